@@ -1,0 +1,34 @@
+Partial Class ScripAddMultiLeggedDummy
+    Inherits GUI.cmpUserControl
+
+    'UserControl overrides dispose to clean up the component list.
+    Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing Then
+            If Not (components Is Nothing) Then
+                components.Dispose()
+            End If
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
+        Me.SuspendLayout()
+        '
+        'ScripAddMultiLeggedDummy
+        '
+        Me.AutoSize = True
+        Me.Font = New System.Drawing.Font(FONT_NAME, 8.25!)
+        Me.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Name = "ScripAddMultiLeggedDummy"
+        Me.Size = New System.Drawing.Size(1600, 51)
+        Me.ResumeLayout(False)
+
+    End Sub
+
+End Class

@@ -1,0 +1,258 @@
+Imports Infrastructure
+
+Namespace 큕
+    Partial Friend Module 퀭
+
+        Partial Friend NotInheritable Class eu
+            Friend Function SaveUserSettings() As Boolean
+                Try
+                    ' With no signed-in user, or a UserId of 0, nothing is written and the caller
+                    ' gets False, the same result as a failed save.
+                    If 쿾큯 Is Nothing OrElse 쿾큯.UserId = 0 Then
+                        Return False
+                    End If
+                    ' The settings table for this user is opened once, before any SetValueForKey
+                    ' call. Every write below uses the same 퀎큸 and UserId pair.
+                    UserSettings.OpenTable(퀎큸, 쿾큯.UserId)
+                    ' Every value is stored as text. Readers must parse each key back into its own
+                    ' type.
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.DelayInScripSearchInMW, CStr(퀔큞))
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.ShowAdminPopUp, 퀎큁.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.DisableConfirmationPopUp, 퀎퀬.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.MultipleF6Allow, 퀎큲.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.TruncatePolicyAvgPrc, 퀔큒.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.ThousandSeparator, 퀚퀰.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.ShowDownloadScriptsWarningOnLogin, 퀚퀿.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.ReportAccountPrefix, 퀔퀂)
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.RefreshBooksOnBroadcast, 퀎퀆.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.RefreshMTMInNetPostion, 퀎큠.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.ShowOnlineMTMPL, 퀎쿾.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.ShowSquareOffInNetPosition, CStr(퀚큍))
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.ShowCancelAllInOrderBook, CStr(퀚퀶))
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.FloatingIndices, 쿾쿻.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.ShowAdminOrderTradeMessage, 쿾큒.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.BSECOMMDecimal, 쿾큅.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.DelayInUserSearch, CStr(퀔큣))
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.FilterTimeOutSetting, CStr(퀚퀂))
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.SearchByLoginID, CStr(퀔쿼))
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.SearchByFirstName, CStr(퀔큵))
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.SearchByLastName, CStr(퀔큃))
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.MaxCacheUserCollectionCount, CStr(퀚퀑))
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.ImpVolIntrestRate, CStr(퀔쿿))
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.ImpVolDividentRate, CStr(퀔퀺))
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.DisplaySelectedContractInAdd, 퀎퀔.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.DoNotCloseMWonLock, 퀿퀈.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.SaveWindowLocationAndState, 퀚큤.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.SetBlankBackOfficeId, 퀔클.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.ArbitrageOrderPriceType, 퀿큃)
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.ArbitrageOrderVolumeType, 퀿퀵)
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.ArbitrageOrderVolumeValue, 퀿퀏)
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.ShowSingleLineBroadCast, 퀔큺.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.SetSingleLineFontColourOnly, 퀔큲.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.ShowExchangeMesages, 퀔퀭.ToString())
+                    ' Convert.ToString returns an empty string when 쿾퀉 is Nothing. Calling
+                    ' ToString on Nothing, as the neighbouring lines do, would throw and send the
+                    ' save into the catch.
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.SelectedInteractiveMessageFont, Convert.ToString(쿾퀉))
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.SelectedIndicesFont, 쿾큦.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.BUYConfirmMsgColor, 쿾큁.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.SELLConfirmMsgColor, 쿾퀬.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.BUYTradeMsgColor, 쿾퀅.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.SELLTradeMsgColor, 쿾큌.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.MBPBuyFOREColor, 쿾큉.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.MBPSellFOREColor, 쿾큝.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.MBPBuyBackGroundColor, 쿾큭.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.MBPSellBackGroundColor, 퀔큕.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.ConsolidatedMBPBSEBackColor, 큕())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.ConsolidatedMBPNSEBackColor, 퀫())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.TimeInStatusStripDefault, 퀔퀫.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.TimeInStatusStripForeGroundColor, 퀔퀈.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.TimeInStatusStripBackGroundColor, 퀔퀀.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.DownloadClientMasterOnLogin, 퀔퀘.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.BeepOnTrade, 퀎퀅.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.DownloadTradesOnQuery, 퀎큌.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.RowSelectionChangeOnAR, 퀔큚.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.DefaultOpenSearchPanelInBooks, 퀔퀃.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.BeepOnOrder, 퀎큝.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.FastOrderEntry, 퀿퀫.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.BeepOnTrigger, 퀎큉.ToString())
+                    ' The next several values are read from shared members of other forms and
+                    ' settings classes, not from this module's fields. A null member there throws
+                    ' into the catch.
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.ShowHeader, CStr(frmMultiLegMW_1.SHOW_HEADER))
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.ShowTitleBar, CStr(frmMultiLegMW_1.SHOW_TITLE_BAR))
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.MBPConcise, CStr(frmMarketByPrice.ShowConciseMBP))
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.MBPHideGridLines, CStr(frmMarketByPrice.HideGridLines))
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.ShowTradeTicker, TradeTickerSettings.ShowTradeTicker.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.TradeTickerNoOfPanels, TradeTickerSettings.NoOfPanels)
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.TradeTickerBuyColor, TradeTickerSettings.BuyColor)
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.TradeTickerSellColor, TradeTickerSettings.SellColor)
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.ShowSymbolColor, CStr(MultiLegMW.MultiLegMW.ShowSymbolColor))
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.UseColoredReports, CStr(퀚퀣))
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.ListViewColor, 퀚퀮)
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.FreezeOrderKeyBooks, CStr(퀚큟))
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.FreezeTradeKeyBooks, CStr(퀚퀱))
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.FreezeNetPtnKeyBooks, CStr(퀚퀄))
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.FreezeKeyBooks, CStr(퀚큯))
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.FocusMWfrmBks, CStr(퀚큇))
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.FilterTimeOutSetting, CStr(퀚퀂))
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.ResizeMainWindow, CStr(쿾퀾))
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.AutoShowExchangeTime, CStr(쿾큥))
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.DisableNetposRefreshOnMenuClk, CStr(퀚퀘))
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.DefaultKeymap, 쿾큔)
+                    ' The indices list is built by a call at save time, so a failure inside
+                    ' GetIndicesByTag aborts the save of every later key.
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.DefaultIndices, 퀚쿿.GetIndicesByTag())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.OpenWindowsInTab, 퀿큣.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.OpenWindowsInLogin, 퀿쿼.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.BeepOnReject, 퀔큎.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.SixLakhSeriesAlert, 퀔큶.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.ScripCode5LakhPrefix, 퀔퀹.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.OADefFocusNo, 퀔퀌.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.CloseOnSubmit, 퀔퀍.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.EnableDPRCheck, 퀔퀦.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.AlwaysOpenAllInOrdEntry, 퀔퀟.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.AlwaysOpenAllInNetPos, 퀔큸.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.IsOrdBkOwnOnF3, 쿾퀃.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.IsTrdBkOwnOnF8, 쿾퀼.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.IsDefProInAuction, 쿾큷.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.IsDisableSymInOrdEntry, 쿾퀑.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.IsOrderQtyBlnkOnOpen, 쿾큀.ToString())
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.AvgPrcDec, CStr(퀚큓))
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.RetainLastOrdDetailsOnSubmit, 퀔큱.ToString())
+                    ' Window positions are saved only when 퀚큤 is True, the same flag stored above
+                    ' under SaveWindowLocationAndState. When it is False, earlier saved positions
+                    ' are left as they were.
+                    If 퀚큤 Then
+                        ' Window layout goes to a separate table, opened for the same 퀎큸 and
+                        ' UserId as the preferences.
+                        UserWindowSettings.OpenTable(퀎큸, 쿾큯.UserId)
+                        UserWindowSettings.SaveWindowsLocationAndSize(퀎큸, GUI.FormDetails.WindowsLocationAndSize, True)
+                    End If
+                    ' True is reached only after every write above has run. A throw part-way
+                    ' through skips every later key in this call and returns False.
+                    Return True
+                Catch ex As Exception
+                    ' This is a fresh trace of the current call stack, built here in the handler.
+                    ' The same text is appended to both the log entry and the message box.
+                    Dim trace As New StackTrace()
+                    Logger.WriteLog(a.fn.퀽큒() + trace.ToString())
+                    ' The message box is modal, so False is returned only after the user dismisses
+                    ' it.
+                    MessageBox.Show(a.fn.퀽퀇() + trace.ToString())
+                    Return False
+                End Try
+            End Function
+        End Class
+
+#Region "Enums"
+        ''' <summary>
+        ''' Each member's value equals the number in its name, covering 0 to 14, so casting an
+        ''' Integer index to this enum maps directly.
+        ''' </summary>
+        Public Enum ItemIndex As Integer
+            Item0 = 0
+            Item1 = 1
+            Item2 = 2
+            Item3 = 3
+            Item4 = 4
+            Item5 = 5
+            Item6 = 6
+            Item7 = 7
+            Item8 = 8
+            Item9 = 9
+            Item10 = 10
+            Item11 = 11
+            Item12 = 12
+            Item13 = 13
+            Item14 = 14
+        End Enum
+        ''' <summary>
+        ''' Values run 0 to 13, one fewer than ItemIndex.
+        ''' </summary>
+        Public Enum SlotIndex As Integer
+            Slot0 = 0
+            Slot1 = 1
+            Slot2 = 2
+            Slot3 = 3
+            Slot4 = 4
+            Slot5 = 5
+            Slot6 = 6
+            Slot7 = 7
+            Slot8 = 8
+            Slot9 = 9
+            Slot10 = 10
+            Slot11 = 11
+            Slot12 = 12
+            Slot13 = 13
+        End Enum
+
+
+        ''' <summary>
+        ''' Numbering starts at 1, so an unset field of this type, which defaults to 0, matches no
+        ''' named member.
+        ''' </summary>
+        Public Enum LevelKind As Integer
+            Level1 = 1
+            Level2 = 2
+            Level3 = 3
+            Level4 = 4
+        End Enum
+        Public Enum StatusKind As Integer
+            Status0 = 0
+            Status1 = 1
+            Status2 = 2
+            Status3 = 3
+        End Enum
+
+        ''' <summary>
+        ''' Values match DateTime.Month, for example 3 for March, so a month number casts straight
+        ''' to this enum. An unset value of 0 matches no member.
+        ''' </summary>
+        Public Enum MonthNumber As Integer
+            January = 1
+            February = 2
+            March = 3
+            April = 4
+            May = 5
+            June = 6
+            July = 7
+            August = 8
+            September = 9
+            October = 10
+            November = 11
+            December = 12
+        End Enum
+
+        ''' <summary>
+        ''' Only 1 and 2 are named. The default 0 of an unset field matches neither side.
+        ''' </summary>
+        Public Enum SideKind As Integer
+            Side1 = 1
+            Side2 = 2
+        End Enum
+#End Region
+        ''' <summary>
+        ''' This delegate is Private, so it can be used only inside this module.
+        ''' </summary>
+        Private Delegate Sub UserAlertHitHandler(ByVal notification As UserAlertHitNotification)
+        Public Delegate Sub TextHandler(ByVal text As String)
+
+        ''' <summary>
+        ''' Fields declared with Dim in a Structure are Public. Being a value type, each assignment
+        ''' or argument pass copies all five fields.
+        ''' </summary>
+        Public Structure TradeTickerPostBack
+            ''' <summary>
+            ''' The callback is named by a string, with up to three string parameters, rather than
+            ''' held as a delegate.
+            ''' </summary>
+            Dim callBackFun As String
+            Dim callBackFunParam1 As String
+            Dim callBackFunParam2 As String
+            Dim callBackFunParam3 As String
+            Dim isExchangeTrd As Boolean
+        End Structure
+
+    End Module
+End Namespace

@@ -1,0 +1,670 @@
+Imports a.fn
+Imports Constants.General
+Imports Infrastructure
+
+Namespace 큕
+Partial Friend Module 퀭
+    Public 쿾큇 As Utilities.UtilitiesHelper.UtilityEMS
+    Public 쿾큍 As Utilities.UtilitiesHelper.UtilityScritSql
+
+    Public 쿾퀸 As Utilities.UtilitiesHelper.UtilityScript
+    Public 쿾퀺 As Boolean
+    Public 퀚퀍 As SqlClient.SqlConnection
+    Public 퀚퀚 As SqlClient.SqlConnection
+    Public 퀚쿿 As frmMDI
+    Public 퀎퀯 As Finisar.SQLite.SQLiteConnection
+    Public 퀎퀌 As Boolean
+    Public 퀎퀍 As Boolean
+    Public 퀎퀱 As DataForStocks.GetDataForStocks
+    Public 퀿퀗, 퀿큂, 퀿퀧, 퀿큖 As String()
+    Public 퀿퀁 As String()
+
+    Public Declare Auto Function 큕 Lib "kernel32.dll" Alias "Beep" _
+      (ByVal dwFreq As Integer, _
+       ByVal dwDuration As Integer) As Boolean
+
+    ''' <summary>
+    ''' SetFocus affects only windows owned by the calling thread, so calls belong on the UI thread.
+    ''' </summary>
+    Private Declare Function 큕 Lib "user32" Alias "SetFocus" (ByVal hWnd As IntPtr) As IntPtr
+
+    Public 퀎큈 As String
+
+    ''' <summary>
+    ''' This function is used for setting all existing Expirydates to the Search Control
+    ''' </summary>
+    ''' <param name="ctlSearch"></param>
+    Public Sub 큕(ByVal ctlSearch As SearchControl.SearchControl)
+        ' Expiry dates are set only for a valid exchange. Errors are logged and the control keeps
+        ' its old list.
+        Try
+            If 쿾큇.IsValidExchange(쿾큇.GetExchangeId(퀎큈)) Then ctlSearch.ExpiryDates = 쿾퀸.FetchScriptExpiryDates(쿾큇.GetExchangeId(퀎큈), 퀈())
+        Catch ex As Exception
+            Logger.WriteLog(큪퀅() & ex.Message)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' 퀚퀍 must be set before calling, because it is used as the lock. Queries on it are serialized.
+    ''' On any error, the value assigned before the query is returned.
+    ''' </summary>
+    Public Function 큨() As String
+        Dim strHistFirm = 퀈()
+        SyncLock 퀚퀍
+            Try
+                Dim cmdFromDB As SqlClient.SqlCommand = 퀚퀍.CreateCommand
+                cmdFromDB.CommandText = 큪큌()
+                strHistFirm = cmdFromDB.ExecuteScalar
+                cmdFromDB.Dispose()
+            Catch ex As Exception
+
+            End Try
+        End SyncLock
+        Return strHistFirm
+    End Function
+
+    Public Function 큕(ByVal selector As ContractSelector.ContractSelectorNew, ByVal exchangeId As Integer, ByVal marketId As Integer) As Boolean
+        Dim strikePrice As String
+        Dim symbol As String = selector.Symbol
+        strikePrice = Utilities.UtilitiesHelper.UtilityScript.GetActualStrikePrice(selector.DisplayStrikePrice, selector.MarketId)
+        Return 쿾퀸.ValidateScript(selector.ExchangeId, selector.MarketId, selector.InstrumentName, 쿾퀸.GetLongExpiryDateForScript(selector.ExchangeId, selector.ExpiryDate, selector.MarketId), strikePrice, selector.OptionType, symbol)
+    End Function
+    ''' <summary>
+    ''' Unlike the overload above, the passed marketId replaces selector.MarketId for the strike,
+    ''' the expiry and the validation. The exchange still comes from the selector.
+    ''' </summary>
+    Public Function 퀫(selector As ContractSelector.ContractSelectorNew, exchangeId As Integer, marketId As Integer) As Boolean
+        Dim strikePrice As String
+        Dim symbol As String = selector.Symbol
+        strikePrice = Utilities.UtilitiesHelper.UtilityScript.GetActualStrikePrice(selector.DisplayStrikePrice, marketId)
+        Return 쿾퀸.ValidateScript(selector.ExchangeId, marketId, selector.InstrumentName, 쿾퀸.GetLongExpiryDateForScript(selector.ExchangeId, selector.ExpiryDate, marketId), strikePrice, selector.OptionType, symbol)
+    End Function
+
+
+    ''' <summary>
+    ''' To validate the details entered in the ContractSelector Control
+    ''' </summary>
+    ''' <param name="selector"></param>
+    Public Function 큕(ByVal selector As ContractSelector.SLBContractSelector, ByVal exchangeId As Integer, ByVal marketId As Integer) As Boolean
+        Dim strikePrice As String
+        Dim symbol As String = selector.Symbol
+        strikePrice = Utilities.UtilitiesHelper.UtilityScript.GetActualStrikePrice(selector.DisplayStrikePrice, selector.MarketId)
+        Return 쿾퀸.ValidateScript(selector.ExchangeId, selector.MarketId, selector.InstrumentName, 쿾퀸.GetLongExpiryDateForScript(selector.ExchangeId, selector.ExpiryDate, selector.MarketId), strikePrice, selector.OptionType, symbol)
+    End Function
+    Public Function 큕(ByVal selector As ContractSelector.ContractSelector, ByVal exchangeId As Integer, ByVal marketId As Integer) As Boolean
+        Dim strikePrice As String = Utilities.UtilitiesHelper.UtilityScript.GetActualStrikePrice(selector.DisplayStrikePrice, selector.MarketId)
+        Return 쿾퀸.ValidateScript(selector.ExchangeId, selector.MarketId, selector.InstrumentName, 쿾퀸.GetLongExpiryDateForScript(selector.ExchangeId, selector.ExpiryDate, selector.MarketId), strikePrice, selector.OptionType, selector.Symbol)
+    End Function
+    Public Function 큕(selector As ContractSelector.REPOContractSelector, exchangeId As Integer, marketId As Integer) As Boolean
+        Return 쿾퀸.ValidateRepoScript(selector.ExchangeId, selector.MarketId, selector.SecurityType, selector.Symbol, selector.SettlementType, selector.RepoType, selector.RepoTenure, selector.GetIntMaturityDate)
+    End Function
+    ''' <summary>
+    ''' exchangeId is used only to resolve the long expiry date. The lookup itself uses
+    ''' selector.ExchangeId.
+    ''' </summary>
+    Public Function 큕(ByVal selector As ContractSelector.SLBContractSelector, ByVal exchangeId As Integer) As Utilities.ContractBase
+        Dim strikePrice As String = Utilities.UtilitiesHelper.UtilityScript.GetActualStrikePrice(selector.DisplayStrikePrice, selector.MarketId)
+        Return 쿾퀸.GetScript(selector.ExchangeId, selector.MarketId, selector.Symbol, selector.InstrumentName, 쿾퀸.GetLongExpiryDateForScript(exchangeId, selector.ExpiryDate, selector.MarketId), strikePrice, selector.OptionType)
+    End Function
+    Public Function 큕(ByVal selector As ContractSelector.ContractSelectorNew, ByVal exchangeId As Integer) As Utilities.ContractBase
+        Dim strikePrice As String
+        strikePrice = Utilities.UtilitiesHelper.UtilityScript.GetActualStrikePrice(selector.DisplayStrikePrice, selector.MarketId)
+        Return 쿾퀸.GetScript(selector.ExchangeId, selector.MarketId, selector.Symbol, selector.InstrumentName, 쿾퀸.GetLongExpiryDateForScript(exchangeId, selector.ExpiryDate, selector.MarketId), strikePrice, selector.OptionType)
+    End Function
+    ''' <summary>
+    ''' The passed marketId overrides selector.MarketId throughout the lookup.
+    ''' </summary>
+    Public Function 퀘(selector As ContractSelector.ContractSelectorNew, exchangeId As Integer, marketId As Integer) As Utilities.ContractBase
+        Dim strikePrice As String
+        strikePrice = Utilities.UtilitiesHelper.UtilityScript.GetActualStrikePrice(selector.DisplayStrikePrice, marketId)
+        Return 쿾퀸.GetScript(selector.ExchangeId, marketId, selector.Symbol, selector.InstrumentName, 쿾퀸.GetLongExpiryDateForScript(exchangeId, selector.ExpiryDate, marketId), strikePrice, selector.OptionType)
+    End Function
+    Public Function 큕(ByVal selector As ContractSelector.ContractSelector, ByVal exchangeId As Integer) As Utilities.ContractBase
+        Dim strikePrice As String
+        strikePrice = Utilities.UtilitiesHelper.UtilityScript.GetActualStrikePrice(selector.DisplayStrikePrice, selector.MarketId)
+        Return 쿾퀸.GetScript(selector.ExchangeId, selector.MarketId, selector.Symbol, selector.InstrumentName, 쿾퀸.GetLongExpiryDateForScript(exchangeId, selector.ExpiryDate, selector.MarketId), strikePrice, selector.OptionType)
+    End Function
+    Public Function 큕(ByVal selector As ContractSelector.REPOContractSelector, ByVal exchangeId As Integer) As Utilities.ContractBase
+        Return 쿾퀸.GetRepoScript(selector.ExchangeId, selector.MarketId, selector.SecurityType, selector.Symbol, selector.SettlementType, selector.RepoType, selector.RepoTenure, selector.GetIntMaturityDate)
+    End Function
+
+    ''' <summary>
+    ''' The equity market looks up by symbol and series. Other markets look up by instrument,
+    ''' expiry, strike and option type. The SQL helper is used when either 퀎퀍 or 퀎퀌 is set.
+    ''' </summary>
+    Public Function 큕(ByVal exchangeId As Integer, ByVal marketId As Integer, ByVal symbol As String, ByVal series As String, ByVal instrumentName As String, ByVal expiryDate As String, ByVal strikePrice As String, ByVal optionType As String) As Utilities.IScript
+        If marketId = MKT_EQUITY_VALUE Then
+            If 퀎퀍 OrElse 퀎퀌 Then
+                Return 쿾큍.GetScript(exchangeId, marketId, symbol, series)
+            Else
+                Return 쿾퀸.GetScript(exchangeId, marketId, symbol, series)
+            End If
+        Else
+            If 퀎퀍 OrElse 퀎퀌 Then
+                Return 쿾큍.GetScript(exchangeId, marketId, symbol, instrumentName, expiryDate, strikePrice, optionType)
+            Else
+                Return 쿾퀸.GetScript(exchangeId, marketId, symbol, instrumentName, expiryDate, strikePrice, optionType)
+            End If
+        End If
+    End Function
+
+    ''' <summary>
+    ''' Returns a string of seperated tokens. Used for Trailer token param
+    ''' </summary>
+    ''' <param name="tokens"></param>
+    Public Function 큕(ByVal tokens As Int64()) As String
+        Dim intIndex As Integer
+        Dim sbTokens As New System.Text.StringBuilder
+        sbTokens.Append(퀈())
+        If tokens Is Nothing OrElse tokens.Length = 0 Then Return 퀈()
+
+        For intIndex = 0 To tokens.Length - 1
+            If tokens(intIndex) > 0 Then
+                sbTokens.Append(tokens(intIndex))
+                sbTokens.Append(퀘큱())
+            End If
+        Next
+        If sbTokens.Length > 0 Then
+            sbTokens.Remove(sbTokens.Length - 1, 1)
+            Return sbTokens.ToString()
+        Else
+            Return sbTokens.ToString()
+        End If
+    End Function
+
+    ''' <summary>
+    ''' Returns a string of the seperated non empty values
+    ''' </summary>
+    ''' <param name="values"></param>
+    Public Function 큕(ByVal values As String()) As String
+        Dim intIndex As Integer
+        Dim sbValues As New System.Text.StringBuilder
+        sbValues.Append(퀈())
+        If values Is Nothing OrElse values.Length = 0 Then Return 퀈()
+
+        For intIndex = 0 To values.Length - 1
+            If values(intIndex) IsNot Nothing Then
+                If values(intIndex).Trim().Length > 0 Then
+                    sbValues.Append(values(intIndex))
+                    sbValues.Append(퀘큱())
+                End If
+            End If
+        Next
+        If sbValues.Length > 0 Then
+            sbValues.Remove(sbValues.Length - 1, 1)
+            Return sbValues.ToString()
+        Else
+            Return 퀈()
+        End If
+    End Function
+
+    ''' <summary>
+    ''' Returns true if the Masters and Screens databases and the screen tables exist
+    ''' </summary>
+    ''' <param name="strFileMissingList"></param>
+    ''' <returns></returns>
+    Public Function 큕(ByRef strFileMissingList As String) As Boolean
+        strFileMissingList = 퀈()
+        If System.IO.File.Exists(Windows.Forms.Application.StartupPath & 큁() & Constants.General.DATABASE_MASTERS & 큳큥()) = False Then
+            strFileMissingList = strFileMissingList & 큪큉() & Constants.General.DATABASE_MASTERS & 큳큥()
+        End If
+
+        If System.IO.File.Exists(Windows.Forms.Application.StartupPath & 큁() & Constants.General.DATABASE_SCREENS & 큳큥()) = False Then
+            strFileMissingList = strFileMissingList & 큪큝() & Constants.General.DATABASE_SCREENS & 큳큥()
+        End If
+
+        If strFileMissingList.Trim.Length > 0 Then Return False
+
+        Try
+            If strFileMissingList.Trim.Length > 0 Then Return False
+            If 큸() Then
+                If Not 퀎퀯 Is Nothing Then
+                    If Not Utilities.LocalDbUtility.DoesTableExist(Constants.General.TABLE_SCREENS, 퀎퀯) Then strFileMissingList = strFileMissingList & 큪큭() & Constants.General.TABLE_SCREENS
+                    If Not Utilities.LocalDbUtility.DoesTableExist(Constants.General.TABLE_SCREEN_FIELDS, 퀎퀯) Then strFileMissingList = strFileMissingList _
+& 퀽큕() & Constants.General.TABLE_SCREEN_FIELDS
+
+                End If
+            End If
+        Catch ez As Exception
+            Logger.WriteLog(퀽퀫() + ez.Message.ToString)
+            Logger.WriteLog(퀽퀫() + ez.StackTrace.ToString)
+        End Try
+        If strFileMissingList.Trim.Length > 0 Then Return False
+        strFileMissingList = 퀈()
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Returns False while 쿾퀺 is set. The first call only creates the script helper and builds its
+    ''' collections, then returns True. Later calls reconnect the masters, reopen the shared masters
+    ''' connection, rebuild the collections and return the ConnectMasters result.
+    ''' </summary>
+    Public Function 큜() As Boolean
+        If 쿾퀺 Then Return False
+        Try
+            If 쿾퀸 Is Nothing Then
+                쿾퀸 = Utilities.UtilitiesHelper.UtilityScript.GetInstance
+
+                If Not 퀎퀱 Is Nothing Then 퀎퀱.SecureServletList = 쿾퀸.SecureServlets
+
+                퀰()
+
+            Else
+                Dim mres As Boolean = 쿾퀸.ConnectMasters()
+
+                If Utilities.UtilitiesHelper.UtilityScript.MastersConnection IsNot Nothing AndAlso Utilities.UtilitiesHelper.UtilityScript.MastersConnection.State <> ConnectionState.Open Then Utilities.UtilitiesHelper.UtilityScript.MastersConnection.Open()
+                퀰()
+
+                Return mres
+            End If
+            Return True
+
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Every valid exchange and market pair is initialized, and a failure on one pair is swallowed
+    ''' so the remaining pairs still load.
+    ''' </summary>
+    Public Sub 퀰()
+        Try
+            'Initialize the Collections Method
+            쿾퀸.InitializeCollections()
+            If 퀎퀍 OrElse 퀎퀌 Then 쿾큍.InitializeCollections()
+            If Not 쿾큇 Is Nothing Then
+                쿾퀸.DTEXMKTINSTNMwise = New System.Data.DataSet()
+                For i As Integer = 0 To 쿾큇.ValidExhangeIDs.Length - 1
+                    For j As Integer = 0 To 쿾큇.MARKETS.Length - 1
+                        ' A zero market id marks an unused slot for that exchange.
+                        If 쿾큇.ValidMarketIDs(i, j) <> 0 Then
+                            Try
+                                If 퀎퀍 OrElse 퀎퀌 Then 쿾큍.Initialize(쿾큇.ValidExhangeIDs(i), 쿾큇.ValidMarketIDs(i, j))
+                                쿾퀸.Initialize(쿾큇.ValidExhangeIDs(i), 쿾큇.ValidMarketIDs(i, j))
+                            Catch
+                            End Try
+                        End If
+                    Next
+                Next
+
+                쿾퀸.Initialize(2, 200)
+                쿾퀸.Initialize(2, 400)
+
+
+
+                ' The task is started and not awaited, so this method returns before it finishes.
+                Try
+                    Dim t1 As Threading.Tasks.Task = Threading.Tasks.Task.Factory.StartNew(New Action(AddressOf kg))
+                Catch ex As Exception
+                    Logger.WriteLog(큰퀊() & ex.Message)
+                End Try
+            End If
+        Catch e As Exception
+            Logger.WriteLog(퀽퀘() & e.Message)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Fills the ZALVITRO and NSE equity symbol and company name lists and shares them with the order
+    ''' entry and search screens.
+    ''' </summary>
+    Private Sub 큊()
+        Try
+            퀿퀗 = 쿾퀸.GetScriptSymbols(EX_ZALVITRO_VALUE, MKT_EQUITY_VALUE, 퀈, 퀈, False)
+            퀿퀧 = 쿾퀸.GetScriptCompanyName(EX_ZALVITRO_VALUE, MKT_EQUITY_VALUE, 퀈)
+            퀿큂 = 쿾퀸.GetScriptSymbols(EX_NSE_VALUE, MKT_EQUITY_VALUE, 퀈, 퀈, False)
+            퀿큖 = 쿾퀸.GetScriptCompanyName(EX_NSE_VALUE, MKT_EQUITY_VALUE, 퀈)
+
+            '117796 - When running the BUY/SELL control , 
+            'all companies column does not contain any data instead of random entry its blank.
+
+            'Intialize the control with the company symbols which can be found in EMS_SCRIPT NAME table
+            OrderEntry.BuySellCashControl.SymbolEquityZalvitro = 퀿퀗
+            OrderEntry.BuySellCashControl.SymbolEquityNse = 퀿큂
+
+
+            Search.frmSearchContracts.ZALVITRO_EQ_Symbols = 퀿퀗
+            Search.frmSearchContracts.NSE_EQ_Symbols = 퀿큂
+            Search.frmSearchContracts.ZALVITRO_EQ_CompanyNames = 퀿퀧
+            Search.frmSearchContracts.NSE_EQ_CompanyNames = 퀿큖
+
+            퀿퀁 = 쿾퀸.GetScriptSymbols(EX_ZALVITRO_VALUE, MKT_EGR_VALUE, 퀈, 퀈, False)
+
+        Catch e As Exception
+            Logger.WriteLog(퀽퀈() & e.Message)
+        End Try
+
+
+    End Sub
+
+    ''' <summary>
+    ''' Same pattern for the SQL script helper: the first call creates it and seeds the equity
+    ''' symbol lists, and later calls only reconnect.
+    ''' </summary>
+    Public Function 큰() As Boolean
+        If 쿾퀺 Then Return False
+        Try
+            If 쿾큍 Is Nothing Then
+                쿾큍 = Utilities.UtilitiesHelper.UtilityScritSql.GetInstance
+                OrderEntry.BuySellCashControl.SymbolEquityZalvitro = 쿾큍.GetScriptSymbols(EX_ZALVITRO_VALUE, MKT_EQUITY_VALUE, 퀈, 퀈, False)
+                OrderEntry.BuySellCashControl.SymbolEquityNse = 쿾큍.GetScriptSymbols(EX_NSE_VALUE, MKT_EQUITY_VALUE, 퀈, 퀈, False)
+                If Not 퀎퀱 Is Nothing Then 퀎퀱.SecureServletList = 쿾큍.SecureServlets
+            Else
+                Return 쿾큍.ConnectMasters()
+
+            End If
+            Return True
+
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Opens the screens database on first use and reopens it if it was closed. A connection that
+    ''' still is not open is dropped and opened again from scratch. After an exception the field is
+    ''' cleared so the next call starts fresh.
+    ''' </summary>
+    Public Function 퀯() As Boolean
+        Try
+            If 퀚퀚 Is Nothing Then
+                Utilities.LocalDbUtilitySQL.OpenDatabase(퀚퀚, Constants.General.DATABASE_SCREENS, False)
+            Else
+                If 퀚퀚.State = ConnectionState.Closed Then 퀚퀚.Open()
+                If 퀚퀚.State <> ConnectionState.Open Then
+                    퀚퀚 = Nothing
+                    퀯()
+                End If
+            End If
+            Return True
+        Catch ex As Exception
+            퀚퀚 = Nothing
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Same open-or-reopen rule for the local screens connection used by the table checks.
+    ''' </summary>
+    Public Function 큸() As Boolean
+        Try
+            If 퀎퀯 Is Nothing Then
+                LocalDbUtility.OpenDatabase(퀎퀯, Constants.General.DATABASE_SCREENS, False)
+            Else
+                If 퀎퀯.State = ConnectionState.Closed Then 퀎퀯.Open()
+                If 퀎퀯.State <> ConnectionState.Open Then
+                    퀎퀯 = Nothing
+                    큸()
+                End If
+            End If
+            Return True
+        Catch ex As Exception
+            퀎퀯 = Nothing
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' The helper disconnects first, and then the shared masters connection is closed if it is
+    ''' still open.
+    ''' </summary>
+    Public Function 큱() As Boolean
+        Try
+            If Not 쿾퀸 Is Nothing Then 쿾퀸.DisConnectMasters()
+            If Not Utilities.UtilitiesHelper.UtilityScript.MastersConnection Is Nothing AndAlso Utilities.UtilitiesHelper.UtilityScript.MastersConnection.State <> ConnectionState.Closed Then
+                Utilities.UtilitiesHelper.UtilityScript.MastersConnection.Close()
+            End If
+            Return True
+
+        Catch ex As Exception
+            Logger.WriteLog(퀽퀀() & ex.Message)
+            Logger.WriteLog(퀽퀀() & ex.StackTrace)
+            Return False
+        End Try
+    End Function
+
+    Public Function 퀟() As Boolean
+        Try
+            If Not 쿾큍 Is Nothing Then 쿾큍.DisConnectMasters()
+
+            Return True
+
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
+
+    Public Function 큶() As Boolean
+        Try
+            If Not 퀎퀯 Is Nothing Then
+                If 퀎퀯.State <> ConnectionState.Closed Then
+                    퀎퀯.Close()
+                End If
+            End If
+            Return True
+
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
+#Region " SCREENS TABLE MANIPULATION "
+    ''' <summary>
+    ''' Returns True only when the first row of the query has a column value equal to intValue. No
+    ''' rows, a different value or any error gives False.
+    ''' </summary>
+    Private Function 큕(ByVal intValue As Integer) As Boolean
+        Dim cmdMasters As Finisar.SQLite.SQLiteCommand = Nothing
+        Dim drMasters As Finisar.SQLite.SQLiteDataReader = Nothing
+
+        Try
+            ' The masters connection has to be ready before a command is created on it.
+            If Not 큜() Then Return False
+
+            Dim strSql As String = 퀽큓()
+
+            Try
+                cmdMasters = Utilities.UtilitiesHelper.UtilityScript.MastersConnection.CreateCommand
+                cmdMasters.CommandType = CommandType.Text
+                cmdMasters.CommandText = strSql.ToString()
+                drMasters = cmdMasters.ExecuteReader()
+
+                If drMasters.Read() Then _
+                    If drMasters(퀽퀂()) = intValue Then Return True
+            Catch ex As Exception
+                Return False
+            Finally
+                If drMasters IsNot Nothing Then
+                    drMasters.Close()
+                    If cmdMasters IsNot Nothing Then cmdMasters.Dispose()
+                    drMasters = Nothing
+                End If
+                cmdMasters = Nothing
+            End Try
+
+            Return False
+
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
+
+
+    ''' <summary>
+    ''' Selects the List Box items of the order types in a comma seperated string
+    ''' </summary>
+    ''' <param name="lstValue"></param>
+    Public Sub 큕(ByVal strValue As String, ByRef lstValue As ListBox)
+        If strValue Is Nothing Then
+            Return
+        End If
+        Dim strTemp() As String
+        strTemp = strValue.Split(","c)
+        Dim counter As Integer
+        For counter = 0 To strTemp.Length - 1
+            If strTemp(counter).Trim() = ORDER_TYPE_INTRADAY_VALUE Then lstValue.SetSelected(0, True)
+
+
+            If strTemp(counter).Trim() = ORDER_TYPE_DELIVERY_VALUE Then lstValue.SetSelected(1, True)
+
+
+            If strTemp(counter).Trim() = ORDER_TYPE_MTF_VALUE Then lstValue.SetSelected(2, True)
+
+
+            If strTemp(counter).Trim() = ORDER_TYPE_PTST_VALUE Then lstValue.SetSelected(3, True)
+
+        Next
+
+    End Sub
+
+    ''' <summary>
+    ''' Pads short text to the given length and cuts long text. For example, a 10-character item
+    ''' with a length of 6 returns its first 6 characters. A Nothing item throws.
+    ''' </summary>
+    Public Function 큕(ByVal strItem As String, ByVal intTotalLength As Integer) As String
+        If strItem.Length < intTotalLength Then
+            Do While (strItem.Length < intTotalLength)
+                strItem = strItem & 퀈퀉()
+            Loop
+            Return strItem
+        Else
+            Return strItem.Substring(0, intTotalLength)
+        End If
+    End Function
+
+    ''' <summary>
+    ''' Loads the assembly named by the text before the first dot and lists the field values of the
+    ''' type named by the full path. For example, "A.ns.cls" loads assembly "A" and reads type
+    ''' "A.ns.cls". Fields are read with no target object, so every returned field must be static
+    ''' and hold a String.
+    ''' </summary>
+    Public Function 클(ByVal pathstring As String) As String()
+        'pathstring = A.name_space.class_name
+        'Public core assembly
+        Dim objAssembly As System.Reflection.Assembly = _
+            CType(GetType(System.Reflection.Assembly).InvokeMember(퀽클(), _
+            System.Reflection.BindingFlags.InvokeMethod _
+            Or System.Reflection.BindingFlags.Public _
+            Or System.Reflection.BindingFlags.Static, _
+            Nothing, Nothing, New Object() {pathstring.Split("."c).GetValue(0)}), System.Reflection.Assembly)
+        Dim objType As System.Type = objAssembly.GetType(pathstring)
+        Dim objFields() As System.Reflection.FieldInfo = _
+            (objType.GetFields(System.Reflection.BindingFlags.Public _
+            Or System.Reflection.BindingFlags.NonPublic _
+            Or System.Reflection.BindingFlags.Instance _
+            Or System.Reflection.BindingFlags.Static))
+        Dim strReturnData(objFields.Length - 1) As String
+        Dim iCounter As Integer = 0
+
+        Dim objField As System.Reflection.FieldInfo
+        For Each objField In objFields
+            If Not (objField.Name.StartsWith(퀽큞()) OrElse objField.Name.StartsWith(퀽큣())) Then
+                strReturnData(iCounter) = _
+                CType(objField.GetValue(Nothing), String)
+                iCounter = iCounter + 1
+            End If
+        Next
+        ' The array is cut down to the fields actually collected, dropping the slots left for
+        ' skipped names.
+        If iCounter >= 0 Then
+            ReDim Preserve strReturnData(iCounter - 1)
+            Return strReturnData
+        Else
+            Return Nothing
+        End If
+    End Function
+
+
+    ''' <summary>
+    ''' Appends the suffix to every element in place. A Nothing element becomes just the suffix. A
+    ''' Nothing array throws.
+    ''' </summary>
+    Public Function 큕(ByRef strArray() As String, ByVal strSuffix As String) As Boolean
+        Dim intLength As Integer = strArray.Length()
+        Dim intCount As Integer
+
+
+        For intCount = 0 To intLength - 1
+            strArray(intCount) += strSuffix
+        Next
+
+        Return True
+
+    End Function
+
+    ''' <summary>
+    ''' Arrays with two or fewer items count as empty. With 5 items out and 3 in, the output grows
+    ''' to 8 and indexes 5 to 7 get the input. With 2 items out and 3 in, the 2 old items are
+    ''' overwritten.
+    ''' </summary>
+    Public Function 큕(ByRef strOutArray() As String, ByVal strInArray() As String) As Boolean
+        Dim lpCount, ItemsCount, TotalCount, NewArraySize As Integer
+
+        '/ Determine if they are valid arrays
+
+        If strOutArray Is Nothing Then
+            NewArraySize = 0
+        Else
+            If strOutArray.Length > 2 Then
+                NewArraySize = strOutArray.Length
+            Else
+                NewArraySize = 0
+            End If
+        End If
+
+
+        ' An input of two or fewer items leaves the output untouched and returns False.
+        If strInArray.Length > 2 Then
+            ItemsCount = strInArray.Length
+        Else
+            ItemsCount = 0
+            Exit Function
+        End If
+
+        '/ Add the two arrays
+        TotalCount = NewArraySize + ItemsCount - 1
+        ReDim Preserve strOutArray(TotalCount)
+
+        For lpCount = NewArraySize To TotalCount
+            strOutArray(lpCount) = strInArray(lpCount - NewArraySize)
+        Next
+    End Function
+
+    ''' <summary>
+    ''' A zero handle sends focus to the visible active MDI child, or to the main form when there is
+    ''' none. Always returns IntPtr.Zero.
+    ''' </summary>
+    Public Function 퀫(ByVal hWnd As IntPtr) As IntPtr
+        If hWnd <> IntPtr.Zero Then
+            큕(hWnd)
+        Else
+            If 퀚쿿.ActiveMdiChild IsNot Nothing AndAlso 퀚쿿.ActiveMdiChild.Visible AndAlso 퀚쿿.ActiveMdiChild.Handle <> IntPtr.Zero Then
+                큕(퀚쿿.ActiveMdiChild.Handle)
+            Else
+                큕(퀚쿿.Handle)
+            End If
+        End If
+        Return Nothing
+    End Function
+
+
+
+    ''' <summary>
+    ''' Does nothing before the main form is set. Focus errors are ignored.
+    ''' </summary>
+    Public Sub 퀌()
+        Try
+            If 퀚쿿 IsNot Nothing Then
+                If 퀚쿿.ActiveMdiChild IsNot Nothing AndAlso 퀚쿿.ActiveMdiChild.Visible AndAlso 퀚쿿.ActiveMdiChild.Handle <> IntPtr.Zero Then
+                    퀫(퀚쿿.ActiveMdiChild.Handle)
+                Else
+                    퀫(퀚쿿.Handle)
+                End If
+            End If
+        Catch ex As Exception
+
+        End Try
+    End Sub
+#End Region
+End Module
+End Namespace

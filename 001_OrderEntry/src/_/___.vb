@@ -1,0 +1,727 @@
+Imports System.Web
+Imports System.Collections.Specialized
+Imports SocketConnection.SocketHelper
+Imports DataForStocks.GetDataForStocks
+Imports MultiLegMW
+Imports Utilities
+Imports Utilities.LocalDbUtilitySQL
+Imports GUI
+Imports MarketWatch
+Imports SearchControl
+
+Namespace 큕
+Partial Module 퀭
+
+    ''' <summary>
+    ''' This handles StateChange for one local connection. It creates the connection when it is
+    ''' Nothing and reopens it only from Closed, so other states are left alone. Errors are
+    ''' discarded, so a failed reopen leaves the connection closed with no log.
+    ''' </summary>
+    Public Sub 퀫(ByVal e As Object, ByVal m As StateChangeEventArgs)
+
+        Try
+            If 퀿큹 Then Exit Sub
+            If 퀚퀚 Is Nothing Then
+                Utilities.LocalDbUtilitySQL.OpenDatabase(퀚퀚, a.fn.큰퀸(), a.fn.퀈())
+            Else
+                If 퀚퀚.State = ConnectionState.Closed Then
+                    퀚퀚.Open()
+                End If
+            End If
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
+
+    Public Sub 퀘(ByVal e As Object, ByVal m As StateChangeEventArgs)
+        Try
+            If 퀿큹 Then Exit Sub
+            If 퀚퀎 Is Nothing Then
+                Utilities.LocalDbUtilitySQL.OpenDatabase(퀚퀎, a.fn.큃퀏(), a.fn.퀈())
+            Else
+                If 퀚퀎.State = ConnectionState.Closed Then
+                    퀚퀎.Open()
+                End If
+            End If
+
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
+
+    Public Sub 퀈(ByVal e As Object, ByVal m As StateChangeEventArgs)
+
+        Try
+            If 퀿큹 Then Exit Sub
+            If 퀚퀍 Is Nothing Then
+                ' 퀈, 퀀, 큓, 퀂, 클 and 큞 each keep their own connection object to the same per-user
+                ' DATABASE_TRANSACTION file.
+                Utilities.LocalDbUtilitySQL.OpenUserSpecificDatabase(퀚퀍, 쿾큯.UserId, Constants.General.DATABASE_TRANSACTION, Application.StartupPath, a.fn.퀈())
+            Else
+                If 퀚퀍.State = ConnectionState.Closed Then
+                    퀚퀍.Open()
+                End If
+
+            End If
+
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
+    Public Sub 퀀(ByVal e As Object, ByVal m As StateChangeEventArgs)
+        Try
+            If 퀿큹 Then Exit Sub
+            If 퀚퀓 Is Nothing Then
+                Utilities.LocalDbUtilitySQL.OpenUserSpecificDatabase(퀚퀓, 쿾큯.UserId, Constants.General.DATABASE_TRANSACTION, Application.StartupPath, a.fn.퀈())
+            Else
+                If 퀚퀓.State = ConnectionState.Closed Then
+                    퀚퀓.Open()
+                End If
+            End If
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
+
+    Public Sub 큓(ByVal e As Object, ByVal m As StateChangeEventArgs)
+        Try
+            If 퀿큹 Then Exit Sub
+            If 퀚퀆 Is Nothing Then
+                Utilities.LocalDbUtilitySQL.OpenUserSpecificDatabase(퀚퀆, 쿾큯.UserId, Constants.General.DATABASE_TRANSACTION, Application.StartupPath, a.fn.퀈())
+            Else
+                If 퀚퀆.State = ConnectionState.Closed Then
+                    퀚퀆.Open()
+                End If
+            End If
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
+    Public Sub 퀂(ByVal e As Object, ByVal m As StateChangeEventArgs)
+        Try
+            If 퀿큹 Then Exit Sub
+            If 퀚큠 Is Nothing Then
+                Utilities.LocalDbUtilitySQL.OpenUserSpecificDatabase(퀚큠, 쿾큯.UserId, Constants.General.DATABASE_TRANSACTION, Application.StartupPath, a.fn.퀈())
+            Else
+                If 퀚큠.State = ConnectionState.Closed Then
+                    퀚큠.Open()
+                End If
+            End If
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
+    Public Sub 클(ByVal e As Object, ByVal m As StateChangeEventArgs)
+        Try
+            If 퀿큹 Then Exit Sub
+            If 퀚쿾 Is Nothing Then
+                Utilities.LocalDbUtilitySQL.OpenUserSpecificDatabase(퀚쿾, 쿾큯.UserId, Constants.General.DATABASE_TRANSACTION, Application.StartupPath, a.fn.퀈())
+            Else
+                If 퀚쿾.State = ConnectionState.Closed Then
+                    퀚쿾.Open()
+                End If
+            End If
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
+    Public Sub 큞(ByVal e As Object, ByVal m As StateChangeEventArgs)
+        Try
+            If 퀿큹 Then Exit Sub
+            If 퀚퀌 Is Nothing Then
+                Utilities.LocalDbUtilitySQL.OpenUserSpecificDatabase(퀚퀌, 쿾큯.UserId, Constants.General.DATABASE_TRANSACTION, Application.StartupPath, a.fn.퀈())
+
+            Else
+                If 퀚퀌.State = ConnectionState.Closed Then
+                    퀚퀌.Open()
+                End If
+            End If
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
+
+    Public Sub 큣(ByVal e As Object, ByVal m As StateChangeEventArgs)
+        Try
+            If 퀿큹 Then Exit Sub
+            If 퀚퀦 Is Nothing Then
+                ' Unlike the transaction handlers, this passes False instead of
+                ' Application.StartupPath.
+                Utilities.LocalDbUtilitySQL.OpenUserSpecificDatabase(퀚퀦, 쿾큯.UserId, Constants.General.DATABASE_USER_SCREEN_FIELDS, False, a.fn.퀈())
+            Else
+                If 퀚퀦.State = ConnectionState.Closed Then
+                    퀚퀦.Open()
+                End If
+
+            End If
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The getter always returns Compression_Normal and the setter stores nothing. The value read
+    ''' in 큞 is therefore never kept.
+    ''' </summary>
+    Public Property SocketCompression() As String
+        Get
+            Return SocketConnection.SocketHelper.Compression_Normal
+        End Get
+        Set(ByVal value As String)
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' ValidExhangeIDs and EXCHANGES are parallel arrays, and EXCHANGES must be at least as long.
+    ''' IDs with no match leave the constants unchanged, and for a repeated ID the later entry wins.
+    ''' </summary>
+    Public Sub 큓()
+        Dim i As Integer
+        For i = 0 To 쿾큇.ValidExhangeIDs.Length - 1
+            If 쿾큇.ValidExhangeIDs(i) = Constants.General.EX_ZALVITRO_VALUE Then
+                Constants.General.EX_ZALVITRO = 쿾큇.EXCHANGES(i)
+            ElseIf 쿾큇.ValidExhangeIDs(i) = Constants.General.EX_NSE_VALUE Then
+                Constants.General.EX_NSE = 쿾큇.EXCHANGES(i)
+            ElseIf 쿾큇.ValidExhangeIDs(i) = Constants.General.EX_MCX_VALUE Then
+                Constants.General.EX_MCX = 쿾큇.EXCHANGES(i)
+            ElseIf 쿾큇.ValidExhangeIDs(i) = Constants.General.EX_NCDEX_VALUE Then
+                Constants.General.EX_NCDEX = 쿾큇.EXCHANGES(i)
+            ElseIf 쿾큇.ValidExhangeIDs(i) = Constants.General.EX_NMCE_VALUE Then
+                Constants.General.EX_NMCE = 쿾큇.EXCHANGES(i)
+            ElseIf 쿾큇.ValidExhangeIDs(i) = Constants.General.EX_USE_VALUE Then
+                Constants.General.EX_USE = 쿾큇.EXCHANGES(i)
+            ElseIf 쿾큇.ValidExhangeIDs(i) = Constants.General.EX_DGCX_VALUE Then
+                Constants.General.EX_DGCX = 쿾큇.EXCHANGES(i)
+
+            End If
+        Next
+
+
+
+    End Sub
+    ''' <summary>
+    ''' Fields are reset before the read. If it fails partway, fields assigned before the failure
+    ''' keep new values and the rest keep the reset ones; the error goes only to the console.
+    ''' </summary>
+    Public Sub 퀂()
+        Dim ReadMaster As New 퀭.es
+        Try
+            퀿큶 = a.fn.퀈()
+            퀿큠 = a.fn.퀈()
+            퀿퀆 = a.fn.퀈()
+            퀿퀎 = a.fn.퀈()
+            퀿퀹 = a.fn.퀈()
+            퀿퀌 = False
+            ReadMaster.큓(쿾퀥)
+            퀿큶 = ReadMaster.큕()
+            퀿큠 = ReadMaster.퀈()
+            퀿퀆 = ReadMaster.퀘()
+            퀿퀎 = ReadMaster.퀀()
+            퀿퀹 = ReadMaster.퀫()
+            퀿퀌 = ReadMaster.큓()
+        Catch ex As Exception
+            Console.WriteLine(ex.Message)
+        Finally
+            ReadMaster = Nothing
+        End Try
+    End Sub
+    Public Sub 클()
+        Dim Theme_Ts As New Utilities.UtilityThemeSetting
+        Dim Theme_Str As String()
+        Try
+            Theme_Ts.ReadSettings()
+            퀎퀾 = Theme_Ts.StrTheme
+            ' StrThemeRGBs needs at least nine integers separated by "|". For example,
+            ' "10|20|30|40|50|60|70|80|90" sets 퀎큫 to 10 and 퀎큧 to 90. Fewer parts or non-numeric
+            ' text throw; the error is logged, and colours set before the failure stay.
+            Theme_Str = Theme_Ts.StrThemeRGBs.Split("|"c)
+            퀎큫 = CInt(Theme_Str(0).ToString)
+            퀎퀪 = CInt(Theme_Str(1).ToString)
+            퀎퀢 = CInt(Theme_Str(2).ToString)
+            퀎큀 = CInt(Theme_Str(3).ToString)
+            퀎퀑 = CInt(Theme_Str(4).ToString)
+            퀎큷 = CInt(Theme_Str(5).ToString)
+            퀎큑 = CInt(Theme_Str(6).ToString)
+            퀎퀩 = CInt(Theme_Str(7).ToString)
+            퀎큧 = CInt(Theme_Str(8).ToString)
+
+            Dim Theme_FontStr As String()
+            ' The font string needs at least three integers separated by "|".
+            Theme_FontStr = Theme_Ts.StrThemeFontRGBs.Split("|"c)
+            퀎퀊 = CInt(Theme_FontStr(0).ToString)
+            퀎퀥 = CInt(Theme_FontStr(1).ToString)
+            퀎퀨 = CInt(Theme_FontStr(2).ToString)
+        Catch ex As Exception
+            Infrastructure.Logger.WriteLog(a.fn.큪퀊() & ex.Message)
+        Finally
+            Theme_Ts = Nothing
+        End Try
+    End Sub
+    Public Sub 큞()
+        Dim CS As New ConnSettings
+        Try
+            CS.ReadSettings(쿾퀥)
+            쿾퀄 = Utilities.UtilitiesHelper.UtilityConnParameters.GetInstance
+            쿾퀄.SERVER = CS.Server
+
+            쿾퀄.PROXYSERVER = CS.ProxyServer
+            쿾퀄.PROXYPORT = CS.ProxyPort
+            쿾퀄.PROXYSOCKSPORT = CS.ProxySocksPort
+            쿾퀄.PROXYUSER = CS.ProxyUser
+            쿾퀄.PROXYPASSWORD = CS.ProxyPassword
+
+            퀎큟 = CS.VSATUser
+
+            퀎큥 = CS.FtpServer
+            퀎큔 = CS.FtpUserName
+            퀎퀳 = CS.FtpPassword
+            퀎쿽 = CS.FtpPath
+            퀎크 = CS.FtpMastersFileName
+            퀎쿻 = CS.FtpScreensFileName
+            퀎큒 = CS.FtpCommoditiesFileName
+            퀿퀤 = CS.LockInterval
+            퀿퀛 = CS.LogOutTime
+            퀎큢 = CS.HTTPTimeOut
+            ' This timeout is shared by every GetDataForStocks user, not just this module.
+            DataForStocks.GetDataForStocks.HttpTimeOut = CS.HTTPTimeOut
+            퀎큋 = CS.HTTPCompressed
+            퀔큖 = CS.UseSecureHTTP
+
+            SocketCompression = CS.SocketCompression
+
+            쿾퀞 = CS.CombinedMBP
+            쿾쿿 = CS.CombinedMBP
+            퀎퀱 = 퀷()
+            ' 퀔큖 is copied to both DataForStocks and 쿾퀄 so all request paths agree on the secure
+            ' setting.
+            If 퀔큖 = True Then
+                DataForStocks.GetDataForStocks.Use_SecureConnection = True
+                쿾퀄.UserSecureHTTP = True
+            Else
+                DataForStocks.GetDataForStocks.Use_SecureConnection = False
+                쿾퀄.UserSecureHTTP = False
+            End If
+
+            퀔큋 = CS.Multicast
+        Catch ex As Exception
+            Infrastructure.Logger.WriteLog(a.fn.큪퀥() & ex.Message)
+        Finally
+            CS = Nothing
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The first missing item wins, so the order of checks sets which message the user sees. When
+    ''' every check passes, this returns a.fn.퀈(). For the 퀘퀍, 퀘퀀 and 퀘퀦 values of 퀿큶 this also
+    ''' overwrites 퀿퀹.
+    ''' </summary>
+    Public Function 큣() As String
+        Dim sRetMsg As String
+        sRetMsg = a.fn.퀈()
+        쿼()
+        If 쿾퀄 IsNot Nothing Then
+            If 쿾퀄.SERVER Is Nothing OrElse 쿾퀄.SERVER.Trim.Length = 0 Then
+                sRetMsg = a.fn.큪퀨()
+                Return sRetMsg
+            End If
+        Else
+            sRetMsg = a.fn.큪퀨()
+            Return sRetMsg
+        End If
+        If 퀿퀎.Trim.Length = 0 Then
+            sRetMsg = a.fn.큪퀾()
+            Return sRetMsg
+        End If
+        If 퀿퀆.Trim.Length = 0 Then
+            sRetMsg = a.fn.큪큥()
+            Return sRetMsg
+        End If
+        If 퀿큶.Trim.Length = 0 Then
+            sRetMsg = a.fn.큪큔()
+            Return sRetMsg
+        End If
+        If 퀿큶 = a.fn.퀘퀍() Then
+            If 퀿퀆.Trim.Length = 0 Then
+                sRetMsg = a.fn.큪퀳()
+                Return sRetMsg
+            End If
+            퀿퀹 = a.fn.퀘큠()
+        ElseIf 퀿큶 = a.fn.퀘퀀() OrElse 퀿큶 = a.fn.퀘퀦() Then
+            If 퀿퀆.Trim.Length = 0 OrElse 퀿큠.Trim.Length = 0 Then
+                sRetMsg = a.fn.큪쿽()
+                Return sRetMsg
+            End If
+            퀿퀹 = a.fn.퀫퀬()
+        ElseIf 퀿큶 = a.fn.퀘퀌() Then
+            If 퀿퀹.Trim.Length = 0 Then
+                sRetMsg = a.fn.큪크()
+                Return sRetMsg
+            End If
+            If 퀿퀹 = a.fn.퀫퀬() Then
+                If 퀿퀆.Trim.Length = 0 Then
+                    sRetMsg = a.fn.큪쿻()
+                    Return sRetMsg
+                End If
+            ElseIf 퀿퀹 = a.fn.퀘쿾() Then
+                If 퀿큠.Trim.Length = 0 Then
+                    sRetMsg = a.fn.큪큒()
+                    Return sRetMsg
+                End If
+            End If
+        End If
+
+
+        Return sRetMsg
+    End Function
+    Public Sub 쿼()
+        If 퀿큶 Is Nothing Then 퀿큶 = a.fn.퀈()
+        If 퀿큠 Is Nothing Then 퀿큠 = a.fn.퀈()
+        If 퀿퀆 Is Nothing Then 퀿퀆 = a.fn.퀈()
+        If 퀿퀎 Is Nothing Then 퀿퀎 = a.fn.퀈()
+        If 퀿퀹 Is Nothing Then 퀿퀹 = a.fn.퀈()
+    End Sub
+    ''' <summary>
+    ''' DoEvents can run other queued UI events, including handlers that re-enter this module.
+    ''' </summary>
+    Public Sub 큵()
+        If 퀹() <> 0 Then
+            System.Windows.Forms.Application.DoEvents()
+        End If
+
+    End Sub
+    ''' <summary>
+    ''' There is no length check here, and the protocol follows 퀔큖 alone. Any failure while fetching
+    ''' the certificate yields Nothing.
+    ''' </summary>
+    Public Function 큕(ByVal URL As String, ByVal ParamsArr() As String, ByVal ValuesArr() As String) As System.Security.Cryptography.X509Certificates.X509Certificate
+        Dim HttpHelper As HTTPRequestHelper.HTTPHelper
+        HttpHelper = New HTTPRequestHelper.HTTPHelper
+        HttpHelper.Method = a.fn.퀟큟()
+        HttpHelper.TimeOut = 퀎큢
+        HttpHelper.IsExpect100Continue = 퀎퀖
+
+        If 쿾퀄.PROXYSERVER IsNot Nothing Then
+            HttpHelper.ProxyServer = 쿾퀄.PROXYSERVER
+            HttpHelper.ProxyPort = 쿾퀄.PROXYPORT
+            If 쿾퀄.PROXYUSER IsNot Nothing Then
+                HttpHelper.ProxyUserId = 쿾퀄.PROXYUSER
+                HttpHelper.ProxyUserPassword = 쿾퀄.PROXYPASSWORD
+            End If
+        End If
+        If 퀔큖 = True Then
+            HttpHelper.Protocol = a.fn.큓큣()
+        Else
+            HttpHelper.Protocol = a.fn.큓큵()
+        End If
+        HttpHelper.Server = 쿾퀄.SERVER
+        HttpHelper.Servlet = URL
+        HttpHelper.CompressData = 퀎큋
+        ParamsArr(ParamsArr.Length - 1) = 쿾퀄.ThickClientParameter
+        ValuesArr(ValuesArr.Length - 1) = 쿾퀄.ThickClientValue
+        ParamsArr(ParamsArr.Length - 2) = 쿾퀄.LoginKeyName
+        If 쿾퀄.LoginKeyValue Is Nothing Then
+            ValuesArr(ValuesArr.Length - 2) = a.fn.퀈()
+        Else
+            ValuesArr(ValuesArr.Length - 2) = 쿾퀄.LoginKeyValue
+        End If
+        HttpHelper.setValues(ParamsArr, ValuesArr)
+        Try
+            Return HttpHelper.GetCertificate()
+        Catch ex As Exception
+
+        End Try
+        Return Nothing
+    End Function
+
+    ''' <summary>
+    ''' The caller must reserve the last two slots of both arrays. The last slot is overwritten with
+    ''' the thick-client parameter and value, and the one before it with the login key name and
+    ''' value. The caller's arrays are changed in place, and arrays shorter than two elements throw
+    ''' outside the Try.
+    ''' </summary>
+    Public Function 큕(ByVal URL As String, ByVal ParamsArr() As String, ByVal ValuesArr() As String, Optional ByVal secure As Boolean = False, Optional ByVal Callback As [Delegate] = Nothing, Optional ByVal isOrderBook As Boolean = False, Optional ByVal sOrderNumber As String = "") As String
+
+        Dim HttpHelper As HTTPRequestHelper.HTTPHelper
+
+        If ParamsArr.Length <> ValuesArr.Length Then
+            Return a.fn.퀟퀻()
+        End If
+        HttpHelper = New HTTPRequestHelper.HTTPHelper
+        HttpHelper.Method = a.fn.퀟큟()
+        HttpHelper.TimeOut = 퀎큢
+        HttpHelper.IsExpect100Continue = 퀎퀖
+
+        If 쿾퀄.PROXYSERVER IsNot Nothing Then
+            HttpHelper.ProxyServer = 쿾퀄.PROXYSERVER
+            HttpHelper.ProxyPort = 쿾퀄.PROXYPORT
+            If 쿾퀄.PROXYUSER IsNot Nothing Then
+                HttpHelper.ProxyUserId = 쿾퀄.PROXYUSER
+                HttpHelper.ProxyUserPassword = 쿾퀄.PROXYPASSWORD
+            End If
+        End If
+        ' The protocol depends only on 퀂(URL) and 퀔큖. The secure argument is overwritten here, so
+        ' the value a caller passes has no effect.
+        secure = 퀂(URL)
+        If secure OrElse 퀔큖 = True Then
+            HttpHelper.Protocol = a.fn.큓큣()
+        Else
+            HttpHelper.Protocol = a.fn.큓큵()
+        End If
+        HttpHelper.Server = 쿾퀄.SERVER
+        HttpHelper.Servlet = URL
+        HttpHelper.CompressData = 퀎큋
+        HttpHelper.OrderNumberForCancel = sOrderNumber
+        HttpHelper.isOrderBook = isOrderBook
+        ParamsArr(ParamsArr.Length - 1) = 쿾퀄.ThickClientParameter
+        ValuesArr(ValuesArr.Length - 1) = 쿾퀄.ThickClientValue
+        ParamsArr(ParamsArr.Length - 2) = 쿾퀄.LoginKeyName
+        If 쿾퀄.LoginKeyValue Is Nothing Then
+            ValuesArr(ValuesArr.Length - 2) = a.fn.퀈()
+        Else
+            ValuesArr(ValuesArr.Length - 2) = 쿾퀄.LoginKeyValue
+        End If
+        HttpHelper.setValues(ParamsArr, ValuesArr)
+
+        Try
+            ' With a callback, the request runs through sendThread and this returns a.fn.퀈() at
+            ' once; the reply comes only through the event. isOrderBook decides which event and
+            ' delegate type are used. A delegate of the other type fails the DirectCast and comes
+            ' back as error text from the Catch.
+            If Not Callback Is Nothing Then
+                If Not isOrderBook Then
+                    AddHandler HttpHelper.OnHTTPResponseCompleted, DirectCast(Callback, HTTPRequestHelper.HTTPHelper.ResponseReturned)
+                    HttpHelper.sendThread()
+                    Return a.fn.퀈()
+                Else
+                    AddHandler HttpHelper.OnHTTPOrderResponseCompleted, DirectCast(Callback, HTTPRequestHelper.HTTPHelper.ResponseReturnedForOrder)
+                    HttpHelper.sendThread()
+                    Return a.fn.퀈()
+                End If
+            Else
+                Return HttpHelper.send
+            End If
+
+        Catch ex As Exception
+            If UCase(ex.Message).IndexOf(a.fn.큪퀇()) > -1 Then
+                Return a.fn.큪퀋()
+            Else
+                Return a.fn.큞큀() & ex.Message & a.fn.퀟퀱()
+            End If
+        End Try
+
+
+    End Function
+
+    ''' <summary>
+    ''' This is the same as the 큕 overload with a callback, except that the host is 퀿퀎 joined with
+    ''' a.fn.큪큗() instead of 쿾퀄.SERVER. It also leaves IsExpect100Continue at the helper's default.
+    ''' </summary>
+    Public Function 퀫(ByVal URL As String, ByVal ParamsArr() As String, ByVal ValuesArr() As String, Optional ByVal secure As Boolean = False, Optional ByVal Callback As [Delegate] = Nothing, Optional ByVal isOrderBook As Boolean = False, Optional ByVal sOrderNumber As String = "") As String
+
+        Dim HttpHelper As HTTPRequestHelper.HTTPHelper
+
+        If ParamsArr.Length <> ValuesArr.Length Then
+            Return a.fn.퀟퀻()
+        End If
+        HttpHelper = New HTTPRequestHelper.HTTPHelper
+        HttpHelper.Method = a.fn.퀟큟()
+        HttpHelper.TimeOut = 퀎큢
+
+        If 쿾퀄.PROXYSERVER IsNot Nothing Then
+            HttpHelper.ProxyServer = 쿾퀄.PROXYSERVER
+            HttpHelper.ProxyPort = 쿾퀄.PROXYPORT
+            If 쿾퀄.PROXYUSER IsNot Nothing Then
+                HttpHelper.ProxyUserId = 쿾퀄.PROXYUSER
+                HttpHelper.ProxyUserPassword = 쿾퀄.PROXYPASSWORD
+            End If
+        End If
+        secure = 퀂(URL)
+        If secure OrElse 퀔큖 = True Then
+            HttpHelper.Protocol = a.fn.큓큣()
+        Else
+            HttpHelper.Protocol = a.fn.큓큵()
+        End If
+        HttpHelper.Server = 퀿퀎 & a.fn.큪큗()
+        HttpHelper.Servlet = URL
+        HttpHelper.CompressData = 퀎큋
+        HttpHelper.OrderNumberForCancel = sOrderNumber
+        HttpHelper.isOrderBook = isOrderBook
+        ParamsArr(ParamsArr.Length - 1) = 쿾퀄.ThickClientParameter
+        ValuesArr(ValuesArr.Length - 1) = 쿾퀄.ThickClientValue
+        ParamsArr(ParamsArr.Length - 2) = 쿾퀄.LoginKeyName
+        If 쿾퀄.LoginKeyValue Is Nothing Then
+            ValuesArr(ValuesArr.Length - 2) = a.fn.퀈()
+        Else
+            ValuesArr(ValuesArr.Length - 2) = 쿾퀄.LoginKeyValue
+        End If
+        HttpHelper.setValues(ParamsArr, ValuesArr)
+
+        Try
+            If Not Callback Is Nothing Then
+                If Not isOrderBook Then
+                    AddHandler HttpHelper.OnHTTPResponseCompleted, DirectCast(Callback, HTTPRequestHelper.HTTPHelper.ResponseReturned)
+                    HttpHelper.sendThread()
+                    Return a.fn.퀈()
+                Else
+                    AddHandler HttpHelper.OnHTTPOrderResponseCompleted, DirectCast(Callback, HTTPRequestHelper.HTTPHelper.ResponseReturnedForOrder)
+                    HttpHelper.sendThread()
+                    Return a.fn.퀈()
+                End If
+            Else
+                Return HttpHelper.send
+            End If
+
+        Catch ex As Exception
+            If UCase(ex.Message).IndexOf(a.fn.큪퀇()) > -1 Then
+                Return a.fn.큪퀋()
+            Else
+                Return a.fn.큞큀() & ex.Message & a.fn.퀟퀱()
+            End If
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' This overload uses the module field 퀎퀻 instead of a local helper, so overlapping calls share
+    ''' one request object. Hashtable.Add throws if the table already holds the thick-client or
+    ''' login key. Passing the same table twice therefore fails before the Try.
+    ''' </summary>
+    Public Function 큕(ByVal URL As String, ByVal ParamsArr As Hashtable, Optional ByVal secure As Boolean = False) As String
+        Dim ValueArr(1) As String
+        Dim ValuesStr(1) As String
+        퀎퀻 = New HTTPRequestHelper.HTTPHelper
+        퀎퀻.Method = a.fn.퀟큟()
+        퀎퀻.TimeOut = 퀎큢
+        퀎퀻.IsExpect100Continue = 퀎퀖
+        If 쿾퀄.PROXYSERVER IsNot Nothing Then
+            퀎퀻.ProxyServer = 쿾퀄.PROXYSERVER
+            퀎퀻.ProxyPort = 쿾퀄.PROXYPORT
+        End If
+        ' Proxy credentials are applied even when no proxy server is set, and are skipped when the
+        ' user equals a.fn.퀈(). The array overloads check only the server and Nothing.
+        If 쿾퀄.PROXYUSER IsNot Nothing AndAlso 쿾퀄.PROXYUSER <> a.fn.퀈() Then
+            퀎퀻.ProxyUserId = 쿾퀄.PROXYUSER
+            퀎퀻.ProxyUserPassword = 쿾퀄.PROXYPASSWORD
+        End If
+        secure = 퀂(URL)
+        If secure OrElse 퀔큖 = True Then
+            퀎퀻.Protocol = a.fn.큓큣()
+        Else
+            퀎퀻.Protocol = a.fn.큓큵()
+        End If
+        퀎퀻.Server = 쿾퀄.SERVER
+        퀎퀻.Servlet = URL
+        ValuesStr(0) = 쿾퀄.ThickClientValue
+        ParamsArr.Add(쿾퀄.ThickClientParameter, ValuesStr)
+
+        If 쿾퀄.LoginKeyValue Is Nothing Then
+            ValueArr(0) = a.fn.퀈()
+        Else
+            ValueArr(0) = 쿾퀄.LoginKeyValue
+        End If
+        퀎퀻.CompressData = 퀎큋
+        ParamsArr.Add(쿾퀄.LoginKeyName, ValueArr)
+        퀎퀻.setValues(ParamsArr)
+        Try
+            Return 퀎퀻.send
+        Catch ex As Exception
+            If UCase(ex.Message).IndexOf(a.fn.큪퀇()) > -1 Then
+                Return a.fn.큪퀋()
+            Else
+                Return a.fn.큞큀() & ex.Message & a.fn.큄()
+            End If
+        End Try
+    End Function
+    ''' <summary>
+    ''' The arrays receive the same trailing login and thick-client pairs before being copied into
+    ''' the form fields sent with the file at sLoc. A repeated key in NameValueCollection keeps both
+    ''' values under one name.
+    ''' </summary>
+    Public Function 큕(ByVal URL As String, ByVal ParamsArr() As String, ByVal ValuesArr() As String, ByVal sLoc As String, Optional ByVal secure As Boolean = False) As String
+
+        Dim HttpHelper As HTTPRequestHelper.HTTPHelper
+
+        If ParamsArr.Length <> ValuesArr.Length Then
+            Return a.fn.퀟퀻()
+        End If
+        HttpHelper = New HTTPRequestHelper.HTTPHelper
+        HttpHelper.Method = a.fn.퀟큟()
+        HttpHelper.TimeOut = 퀎큢
+        HttpHelper.IsExpect100Continue = 퀎퀖
+        If 쿾퀄.PROXYSERVER IsNot Nothing Then
+            HttpHelper.ProxyServer = 쿾퀄.PROXYSERVER
+            HttpHelper.ProxyPort = 쿾퀄.PROXYPORT
+            If 쿾퀄.PROXYUSER IsNot Nothing Then
+                HttpHelper.ProxyUserId = 쿾퀄.PROXYUSER
+                HttpHelper.ProxyUserPassword = 쿾퀄.PROXYPASSWORD
+            End If
+        End If
+        secure = 퀂(URL)
+        If secure OrElse 퀔큖 = True Then
+            HttpHelper.Protocol = a.fn.큓큣()
+        Else
+            HttpHelper.Protocol = a.fn.큓큵()
+        End If
+        HttpHelper.Server = 쿾퀄.SERVER
+        HttpHelper.Servlet = URL
+        HttpHelper.CompressData = 퀎큋
+
+        ParamsArr(ParamsArr.Length - 1) = 쿾퀄.ThickClientParameter
+        ValuesArr(ValuesArr.Length - 1) = 쿾퀄.ThickClientValue
+        ParamsArr(ParamsArr.Length - 2) = 쿾퀄.LoginKeyName
+        If 쿾퀄.LoginKeyValue Is Nothing Then
+            ValuesArr(ValuesArr.Length - 2) = a.fn.퀈()
+        Else
+            ValuesArr(ValuesArr.Length - 2) = 쿾퀄.LoginKeyValue
+        End If
+        HttpHelper.setValues(ParamsArr, ValuesArr)
+
+        Try
+            Dim FSIO As NameValueCollection = New NameValueCollection()
+            Dim i As Integer = 0
+            For i = 0 To ParamsArr.Length - 1
+                FSIO.Add(ParamsArr(i), ValuesArr(i))
+            Next
+            Return HttpHelper.UploadFile(sLoc, URL, FSIO)
+        Catch ex As Exception
+            If UCase(ex.Message).IndexOf(a.fn.큪퀇()) > -1 Then
+                Return a.fn.큪퀋()
+            Else
+                Return a.fn.큞큀() & ex.Message & a.fn.퀟퀱()
+            End If
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' An empty or blank href sends nothing, and Nothing throws. LoginKeyValue is added as is, even
+    ''' when it is Nothing, unlike the 큕 overloads, which substitute a.fn.퀈().
+    ''' </summary>
+    Public Sub 큓(ByVal href As String)
+        Dim ValuesArrayList As New ArrayList
+        Dim ParamsArrayList As New ArrayList
+        Dim Lo_DataForStocks As DataForStocks.GetDataForStocks
+        If href.Trim.Length > 0 Then
+
+            Lo_DataForStocks = 퀷()
+            ParamsArrayList.Add(a.fn.퀈퀢())
+            ValuesArrayList.Add(a.fn.퀈퀊())
+            ParamsArrayList.Add(a.fn.큞큌())
+            ValuesArrayList.Add(a.fn.큈())
+            ParamsArrayList.Add(a.fn.큞큉())
+            ValuesArrayList.Add(href)
+            ParamsArrayList.Add(쿾퀄.LoginKeyName)
+            ValuesArrayList.Add(쿾퀄.LoginKeyValue)
+            ParamsArrayList.Add(쿾퀄.ThickClientParameter)
+            ValuesArrayList.Add(쿾퀄.ThickClientValue)
+            Lo_DataForStocks.GetDataFromServer(Constants.BroadcastMessageBean.URL_BROADCAST_SERVLET, ParamsArrayList.ToArray(GetType(String)), ValuesArrayList.ToArray(GetType(String)), False, Nothing)
+        End If
+    End Sub
+End Module
+End Namespace

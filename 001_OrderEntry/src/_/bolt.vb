@@ -1,0 +1,494 @@
+Imports CommonDialog.CommonDialogClass
+Imports Constants.Constants.Request
+Imports Constants.Constants.Response
+Imports Constants.Constants.DataType
+Imports Constants.Constants.FieldEnd
+Imports System.Text
+Imports Constants
+Imports InheritedList
+Imports OrderEntry
+Imports ContractSelector.UpdateTokenContractInfo
+Imports ContractSelector.StockOptionToken
+Imports ContractSelector.IndexOptionToken
+Imports ContractSelector.Helper
+Imports ContractSelector.CommodityToken
+Imports ContractSelector.FuturesToken
+Imports Constants.Constants
+Imports ContractSelector.EquityToken
+Imports Infrastructure
+Imports Search
+Imports Utilities
+Imports KeyMaps
+
+Namespace 큕
+Partial Module 퀭
+    ''' <summary>
+    ''' 퀚퀎 and 퀔큊 hold the shared id-0 rows. 퀚퀦 and 퀎큸 hold the logged-in user's rows.
+    ''' </summary>
+    Public 퀚퀎 As System.Data.SqlClient.SqlConnection
+    Public 퀚퀦 As System.Data.SqlClient.SqlConnection
+    Public 퀔큊 As Finisar.SQLite.SQLiteConnection
+    Friend 퀎큸 As Finisar.SQLite.SQLiteConnection
+
+    Public 쿾큔 As String
+    Public 쿾큥 As Boolean
+    Public 쿾큦 As String
+    Public 쿾쿻 As Boolean
+
+    Public 쿾퀉 As String
+    Public 쿾큁 As String
+    Public 쿾퀬 As String
+    Public 쿾퀅 As String
+    Public 쿾큌 As String
+    Public 쿾큉 As String
+    Public 쿾큝 As String
+    Public 쿾큭 As String
+    Public 퀔큕 As String
+
+    Public 쿾큒 As Boolean
+    Public 쿾큅 As Integer
+    Public 쿾큗 As Integer
+    Public 쿾퀾 As Boolean
+
+#Region "Boolean Settings"
+
+    Public 퀔쿼 As Boolean
+    Public 퀔큵 As Boolean
+    Public 퀔큃 As Boolean
+    Public 퀔퀏 As Boolean
+    Public 퀔퀐 As Boolean
+    Public 퀔큺 As Boolean
+    Public 퀔큲 As Boolean
+    Public 퀔퀭 As Boolean
+    Public 퀔큎 As Boolean
+    Public 퀔큚 As Boolean
+    Public 퀔퀃 As Boolean
+    Public 퀔큥 As Boolean
+    Public 퀔큔 As Boolean
+    Public 퀔쿽 As Boolean
+    Public 퀔크 As Boolean
+    Public 퀔큒 As Boolean
+
+#End Region
+
+    Public 퀔퀘 As Boolean
+    Public 퀔퀲 As Boolean
+
+    Public 퀔큞 As Long
+    Public 퀔큣 As Long
+    Private 퀔퀽 As Integer
+    Public 퀔퀫 As Boolean
+    Public 퀔퀈 As String
+    Public 퀔퀀 As String
+    Public 퀔퀂 As String
+
+    Public 퀔쿿 As Integer
+    Public 퀔퀺 As Integer
+
+    Public 퀚퀘 As Boolean
+    Public 퀚퀂 As Integer
+    Public 퀚큤 As Boolean
+    Public 퀚큍 As Boolean
+    Public 퀚퀶 As Boolean
+    Public 퀚퀣 As Boolean
+    Public 퀚퀮 As String
+    Public 퀚큓 As Integer
+    Public 퀚퀰 As Boolean
+    Public 퀚퀿 As Boolean
+    Public 퀚큟 As Boolean
+    Public 퀚퀱 As Boolean
+    Public 퀚퀄 As Boolean
+    Public 퀚큯 As Boolean
+    Public 퀚퀑 As Long
+
+    Public 퀎퀆 As Boolean
+    Public 퀎큠 As Boolean
+    Public 퀎쿾 As Boolean
+    Public 퀎퀔 As Boolean
+    Public 퀎큁 As Boolean
+    Public 퀎퀬 As Boolean
+    Public 퀎퀅 As Boolean
+    Public 퀎큌 As Boolean
+    Public 퀎큉 As Boolean
+    Public 퀎큝 As Boolean
+
+    Private Declare Function SetFocus Lib "user32" (ByVal hWnd As IntPtr) As IntPtr
+
+    Public Declare Auto Function Beep Lib "kernel32.dll" (ByVal dwFreq As Integer, ByVal dwDuration As Integer) As Boolean
+
+    ''' <summary>
+    ''' Starts the helper with the given arguments, first killing the instance recorded in 퀔퀽.
+    ''' Failures are logged, never thrown.
+    ''' </summary>
+    Public Sub 큜(Optional ByVal arguments As String = "")
+        Dim proc As Process = Nothing
+        Try
+            ' GetProcessById throws when that PID no longer runs. The catch then clears the id, so
+            ' a stale id does not block the start below.
+            If 퀔퀽 > 0 Then
+                Try
+                    proc = Process.GetProcessById(퀔퀽)
+                    If proc IsNot Nothing Then
+                        proc.Kill()
+                    Else
+                        퀔퀽 = 0
+                    End If
+                Catch innerEx As Exception
+                    퀔퀽 = 0
+                End Try
+            End If
+            ' proc is still Nothing when no PID was tracked or the lookup threw, so a new Process
+            ' is created.
+            If proc Is Nothing Then
+                proc = New Process
+            End If
+            proc.StartInfo.FileName = a.fn.퀽큀()
+            proc.StartInfo.WorkingDirectory = Application.StartupPath
+            proc.StartInfo.Arguments = arguments
+            proc.Start()
+            ' The PID is stored only when some process with the name from a.fn.퀽퀑 is running.
+            ' Otherwise 퀔퀽 keeps its previous value, and the next call will try to kill that id
+            ' again.
+            Dim processes() As Process = Process.GetProcessesByName(a.fn.퀽퀑())
+            If processes.Length > 0 Then 퀔퀽 = proc.Id
+        Catch ex As Exception
+            Logger.WriteLog(a.fn.퀽큷() & ex.Message)
+            Logger.WriteLog(a.fn.퀽큷() & ex.StackTrace)
+            If proc.StartInfo.WorkingDirectory IsNot Nothing Then
+                Logger.WriteLog(a.fn.퀽퀼() & proc.StartInfo.WorkingDirectory.ToString)
+            End If
+        End Try
+
+    End Sub
+
+    ''' <summary>
+    ''' Kills the process recorded in 퀔큪 and deletes a file in the application folder. Errors are
+    ''' only logged.
+    ''' </summary>
+    Public Sub 큤()
+        Try
+            If 퀔큪 > 0 Then
+                Try
+                    Dim proc As Process = Process.GetProcessById(퀔큪)
+                    If proc IsNot Nothing Then
+                        proc.Kill()
+                    Else
+                        퀔큪 = 0
+                    End If
+                Catch innerEx As Exception
+                    퀔큪 = 0
+                End Try
+            End If
+
+            ' The path is StartupPath joined directly to a.fn.퀽큄 with no separator added, so that
+            ' string has to start with one to land inside the folder.
+            If System.IO.File.Exists(Application.StartupPath & a.fn.퀽큄()) Then
+                System.IO.File.Delete(Application.StartupPath & a.fn.퀽큄())
+            End If
+            'Kill process here.
+            'Check is Process exists.
+            'If exists then kill it.
+            'Set the PID to 0
+        Catch ex As Exception
+            Logger.WriteLog(a.fn.퀽큑() & ex.Message)
+        End Try
+
+    End Sub
+
+    ''' <summary>
+    ''' Handler for AppDomain unhandled exceptions. It casts ExceptionObject to Exception, so it
+    ''' relies on the thrown object being an Exception. IsTerminating tells whether the runtime ends
+    ''' the process after this returns.
+    ''' </summary>
+    Private Sub 큕(sender As Object, e As UnhandledExceptionEventArgs)
+        Dim builder As New StringBuilder
+        builder.AppendLine(a.fn.퀽퀩())
+        builder.AppendLine(a.fn.퀽큧())
+        builder.AppendLine(a.fn.퀀큯())
+        builder.AppendLine(a.fn.퀽큫() & Date.Now.ToString() & a.fn.퀽퀪())
+        builder.AppendLine(a.fn.퀽퀢())
+        builder.AppendLine(a.fn.퀽퀊())
+        builder.AppendLine(a.fn.퀽퀥() & e.IsTerminating)
+        builder.AppendLine(a.fn.퀽퀨() & CType(e.ExceptionObject, Exception).Source)
+        builder.AppendLine(a.fn.퀽퀾() & CType(e.ExceptionObject, Exception).Message)
+        builder.AppendLine(a.fn.퀽큥() & CType(e.ExceptionObject, Exception).TargetSite.Name)
+        builder.AppendLine(a.fn.퀽큔() & CType(e.ExceptionObject, Exception).StackTrace)
+        builder.AppendLine(a.fn.퀽퀳())
+        ' The two blank lines separate one crash entry from the next in the log.
+        builder.AppendLine("")
+        builder.AppendLine("")
+        Logger.WriteLog(builder.ToString(), True)
+    End Sub
+
+    ''' <summary>
+    ''' Overload for Windows Forms thread exceptions. It has the same layout as the handler above
+    ''' but no terminating flag, because this event does not end the process. The two handlers are
+    ''' told apart only by their event-argument types.
+    ''' </summary>
+    Public Sub 큕(sender As Object, e As Threading.ThreadExceptionEventArgs)
+        Dim builder As New StringBuilder
+        builder.AppendLine(a.fn.퀽쿽())
+        builder.AppendLine(a.fn.퀽큧())
+        builder.AppendLine(a.fn.퀀큯())
+        builder.AppendLine(a.fn.퀽큫() & Date.Now.ToString() & a.fn.퀽퀪())
+        builder.AppendLine(a.fn.퀽퀢())
+        builder.AppendLine(a.fn.퀽크())
+        builder.AppendLine(a.fn.퀽퀨() & e.Exception.Source)
+        builder.AppendLine(a.fn.퀽퀾() & e.Exception.Message)
+        builder.AppendLine(a.fn.퀽큥() & e.Exception.TargetSite.Name)
+        builder.AppendLine(a.fn.퀽큔() & e.Exception.StackTrace)
+        builder.AppendLine(a.fn.퀽퀳())
+        builder.AppendLine("")
+        builder.AppendLine("")
+        Logger.WriteLog(builder.ToString(), True)
+    End Sub
+
+    Public 퀿퀫 As Boolean
+
+    Public 퀿퀈 As Boolean
+
+    Public 퀎퀙 As Boolean
+
+    Public 퀿쿼 As Boolean
+
+    Public 퀿큃 As String
+    Public 퀿퀵 As String
+    Public 퀿퀏 As String
+    Public 퀎큲 As Boolean
+
+    Public 퀿큣 As Boolean
+
+    ''' <summary>
+    ''' 퀎퀌 or 퀎퀍 selects the SQL Server store. Otherwise settings go to the SQLite store.
+    ''' </summary>
+    Public Sub 퀙()
+        If 퀎퀌 OrElse 퀎퀍 Then
+            큪()
+        Else
+            큙()
+        End If
+    End Sub
+    Public Function 큙() As Boolean
+        ' .Result blocks the caller until kh finishes, and any exception from it arrives wrapped
+        ' in an AggregateException.
+        Return Task(Of Boolean).Factory.StartNew(AddressOf eu.큋큩.kh).Result
+    End Function
+    ''' <summary>
+    ''' Expects 쿾큯 to be set and 퀎큸 opened by the caller, since neither is checked here.
+    ''' </summary>
+    Public Sub 큡()
+        UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.FitToColumn, 퀔큥.ToString)
+        UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.FitToHeaderData, 퀔큔.ToString)
+    End Sub
+    Public Sub 큳()
+        UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.FitToColumnAll, 퀔쿽.ToString)
+        UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.FitToHeaderDataAll, 퀔크.ToString)
+    End Sub
+
+    ''' <summary>
+    ''' Saves every per-user setting to the SQL store. Returns False when no user is logged in or
+    ''' when any write throws. After a throw, the keys after the failing one are not written in this
+    ''' call.
+    ''' </summary>
+    Public Function 큪() As Boolean
+        Try
+            ' UserId 0 is treated as no user, so these per-user saves never touch the shared id-0
+            ' rows.
+            If 쿾큯 Is Nothing OrElse 쿾큯.UserId = 0 Then
+                Return False
+            End If
+
+            ' The connection is reopened only when it is Nothing or Closed.
+            If 퀚퀦 Is Nothing OrElse 퀚퀦.State = ConnectionState.Closed Then
+                UserSettingsSQL.OpenTable(퀚퀦, 쿾큯.UserId)
+            End If
+
+            ' A blank default market falls back to the NSE exchange string. If 퀎큈 is Nothing, Trim
+            ' throws and nothing at all is saved.
+            If 퀎큈.Trim.Length <= 0 Then
+                퀎큈 = 쿾큇.GetExchangeString(Constants.General.EX_NSE_VALUE)
+            End If
+
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.DefaultMarket, 퀎큈)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.DefaultMarketWatch, 쿾큯.DefaultMWID)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.DelayInScripSearchInMW, 퀔큞)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.DelayInUserSearch, 퀔큣)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.SearchByLoginID, 퀔쿼)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.SearchByFirstName, 퀔큵)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.SearchByLastName, 퀔큃)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.MaxCacheUserCollectionCount, 퀚퀑)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ImpVolIntrestRate, 퀔쿿)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ImpVolDividentRate, 퀔퀺)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ShowAdminPopUp, 퀎큁.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.TruncatePolicyAvgPrc, 퀔큒.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ThousandSeparator, 퀚퀰.ToString)
+            UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettingsSQL.MultipleF6Allow, 퀎큲.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.DisableConfirmationPopUp, 퀎퀬.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ShowDownloadScriptsWarningOnLogin, 퀚퀿.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ReportAccountPrefix, 퀔퀂)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.RefreshBooksOnBroadcast, 퀎퀆.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.RefreshMTMInNetPostion, 퀎큠.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ShowOnlineMTMPL, 퀎쿾.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.FilterTimeOutSetting, 퀚퀂)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.FloatingIndices, 쿾쿻.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ShowAdminOrderTradeMessage, 쿾큒.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.HighlightedDecimal, 쿾큗.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.BSECOMMDecimal, 쿾큅.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.DisplaySelectedContractInAdd, 퀎퀔.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.DoNotCloseMWonLock, 퀿퀈.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.SaveWindowLocationAndState, 퀚큤.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ArbitrageOrderPriceType, 퀿큃)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ArbitrageOrderVolumeType, 퀿퀵)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ArbitrageOrderVolumeValue, 퀿퀏)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ShowOrderDetails, 퀎퀙.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ShowSingleLineBroadCast, 퀔큺.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.SetSingleLineFontColourOnly, 퀔큲.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ShowExchangeMesages, 퀔퀭.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.SelectedInteractiveMessageFont, 쿾퀉.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.SelectedIndicesFont, 쿾큦.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.BUYConfirmMsgColor, 쿾큁.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.SELLConfirmMsgColor, 쿾퀬.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.BUYTradeMsgColor, 쿾퀅.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.SELLTradeMsgColor, 쿾큌.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.MBPBuyFOREColor, 쿾큉.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.MBPSellFOREColor, 쿾큝.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.MBPBuyBackGroundColor, 쿾큭.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.MBPSellBackGroundColor, 퀔큕.ToString)
+            ' This value comes from the shared BuySellControl field rather than from a module
+            ' field.
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.AccountCode, Global.OrderEntry.BuySellControl.BACKOFFICE_ID_OF_PREVIOUS_ORDER)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.TimeInStatusStripDefault, 퀔퀫.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.TimeInStatusStripForeGroundColor, 퀔퀈.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.TimeInStatusStripBackGroundColor, 퀔퀀.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.DownloadClientMasterOnLogin, 퀔퀘.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.BeepOnTrade, 퀎퀅.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.DownloadTradesOnQuery, 퀎큌.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.RowSelectionChangeOnAR, 퀔큚.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.DefaultOpenSearchPanelInBooks, 퀔퀃.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.FastOrderEntry, 퀿퀫.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.BeepOnReject, 퀔큎.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.BeepOnOrder, 퀎큝.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.BeepOnTrigger, 퀎큉.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ShowHeader, frmMultiLegMW_1.SHOW_HEADER)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ShowTitleBar, frmMultiLegMW_1.SHOW_TITLE_BAR)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.MBPConcise, frmMarketByPrice.ShowConciseMBP)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.MBPHideGridLines, frmMarketByPrice.HideGridLines)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ShowTradeTicker, TradeTickerSettings.ShowTradeTicker.ToString())
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.TradeTickerNoOfPanels, TradeTickerSettings.NoOfPanels)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.TradeTickerBuyColor, TradeTickerSettings.BuyColor)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.TradeTickerSellColor, TradeTickerSettings.SellColor)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ShowSymbolColor, MultiLegMW.MultiLegMW.ShowSymbolColor)
+
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.UseColoredReports, 퀚퀣)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ListViewFont, 퀚퀮)
+
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.FreezeOrderKeyBooks, 퀚큟)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.FreezeTradeKeyBooks, 퀚퀱)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.FreezeNetPtnKeyBooks, 퀚퀄)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.FreezeKeyBooks, 퀚큯)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.FocusMWfrmBks, 퀚큇)
+
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ShowSquareOffInNetPosition, 퀚큍)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ShowCancelAllInOrderBook, 퀚퀶)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ResizeMainWindow, 쿾퀾)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.AutoShowExchangeTime, 쿾큥)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.DisableNetposRefreshOnMenuClk, 퀚퀘)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettings.DefaultKeymap, 쿾큔)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.AvgPrcDec, 퀚큓)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.OpenWindowsInTab, 퀿큣.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.OpenWindowsInLogin, 퀿쿼.ToString)
+            ' 퀚쿿 must be set by this point. If it is Nothing, the exception is caught and the
+            ' function returns False, but every key above has already been written.
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.DefaultIndices, 퀚쿿.GetIndicesByTag)
+            ' True is returned only when every write above finished.
+            Return True
+
+        Catch ex As Exception
+            Logger.WriteLog(a.fn.퀽쿻() & ex.Message)
+        End Try
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' Saves only the ShowAddScripControl flag. The SQLite branch always reopens the table, while
+    ''' the SQL branch opens it only when the connection is missing or closed.
+    ''' </summary>
+    Public Sub 퀽()
+        Try
+            Try
+                If 쿾큯 Is Nothing OrElse 쿾큯.UserId = 0 Then
+                    Return
+                End If
+                If Not 퀎퀌 AndAlso Not 퀎퀍 Then
+                    UserSettings.OpenTable(퀎큸, 쿾큯.UserId)
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.ShowAddScripControl, 퀎큺.ToString)
+                Else
+                    If 퀚퀦 Is Nothing OrElse 퀚퀦.State = ConnectionState.Closed Then
+                        UserSettingsSQL.OpenTable(퀚퀦, 쿾큯.UserId)
+                    End If
+                    UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettings.ShowAddScripControl, 퀎큺.ToString)
+                End If
+            Catch ex As System.Exception
+                Dim trace As StackTrace
+                trace = New StackTrace()
+                ' The trace is built here with New StackTrace, so it shows where this handler runs
+                ' and not where ex was thrown.
+                Logger.WriteLog(a.fn.퀽큒() & trace.ToString)
+                MessageBox.Show(a.fn.퀽퀇() & trace.ToString)
+            End Try
+        Catch ex As System.Exception
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Window positions are saved only when 퀚큤 is on. Every error is swallowed without logging.
+    ''' </summary>
+    Public Sub 큈()
+        Try
+            If 쿾큯 Is Nothing OrElse 쿾큯.UserId = 0 Then
+                Return
+            End If
+            If 퀎퀌 OrElse 퀎퀍 Then
+                If 퀚큤 Then
+                    ' The settings table is opened before the window table in both branches.
+                    If 퀚퀦 Is Nothing OrElse 퀚퀦.State = ConnectionState.Closed Then
+                        UserSettingsSQL.OpenTable(퀚퀦, 쿾큯.UserId)
+                    End If
+                    UserWindowSettingsSQL.OpenTable(퀚퀦, 쿾큯.UserId)
+                    UserWindowSettingsSQL.SaveWindowsLocationAndSize(퀚퀦, GUI.FormDetails.WindowsLocationAndSize, True)
+                End If
+            Else
+                If 퀚큤 Then
+                    If 퀎큸 Is Nothing OrElse 퀎큸.State = ConnectionState.Closed Then
+                        UserSettings.OpenTable(퀎큸, 쿾큯.UserId)
+                    End If
+                    UserWindowSettings.OpenTable(퀎큸, 쿾큯.UserId)
+                    UserWindowSettings.SaveWindowsLocationAndSize(퀎큸, GUI.FormDetails.WindowsLocationAndSize, True)
+                End If
+            End If
+        Catch ex As System.Exception
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Writes the shared back-color flags under user id 0 through the SQLite global connection 퀔큊,
+    ''' not the per-user 퀎큸.
+    ''' </summary>
+    Public Sub 큘()
+        UserSettings.OpenGlobalTable(퀔큊)
+        UserSettings.SetValueForKey(퀔큊, 0L, UserSettings.ShowButtonBackColor, 퀔퀐)
+        UserSettings.SetValueForKey(퀔큊, 0L, UserSettings.ShowTabBackColor, 퀔퀲)
+        UserSettings.SetValueForKey(퀔큊, 0L, UserSettings.ShowFormBackColor, 퀔퀏)
+    End Sub
+
+    ''' <summary>
+    ''' The SQL Server counterpart of 큘 writes the same three keys under user id 0 through 퀚퀎.
+    ''' </summary>
+    Public Sub 퀕()
+        UserSettingsSQL.OpenGlobalTable(퀚퀎)
+        UserSettingsSQL.SetValueForKey(퀚퀎, 0L, UserSettings.ShowButtonBackColor, 퀔퀐)
+        UserSettingsSQL.SetValueForKey(퀚퀎, 0L, UserSettings.ShowTabBackColor, 퀔퀲)
+        UserSettingsSQL.SetValueForKey(퀚퀎, 0L, UserSettings.ShowFormBackColor, 퀔퀏)
+    End Sub
+End Module
+End Namespace

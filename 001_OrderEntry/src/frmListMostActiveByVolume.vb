@@ -1,0 +1,586 @@
+Imports Utilities
+Imports System.IO
+
+Public Class frmListMostActiveByVolume
+    Inherits GUI.cmpForm
+    Implements IBaseForm
+
+    ''' <summary>
+    ''' Mirrors the Win32 LVCOLUMN layout. The offset comments give each field's byte position. The
+    ''' structure is passed ByRef to SendMessage, so field order and types must stay as they are.
+    ''' </summary>
+    Public Structure LV_COLUMN
+
+        '0
+
+        Public mask As Integer
+
+        '4
+
+        Public fmt As Integer
+
+        '8
+
+        Public cx As Integer
+
+        '12
+
+        Public pszText As String
+
+        '16
+
+        Public cchTextMax As Integer
+
+        '20
+
+        Public iSubItem As Integer
+
+        '24
+
+        Public iImage As Integer
+
+        '28
+
+        Public iOrder As Integer
+
+    End Structure
+
+    Enum Parameters As Integer
+        ExchangeId
+        SegmentId
+        MarketId
+        GROUP
+        Top
+        High
+        Low
+        ''' <summary>
+        ''' SIZE is 7, the number of entries before it.
+        ''' </summary>
+        SIZE
+
+    End Enum
+
+    Private Const LVM_FIRST As Integer = 4096
+    Private Const LVCF_ORDER As Integer = &H20
+    ''' <summary>
+    ''' 4096 + 95 = 4191 and 4096 + 96 = 4192, the wide-character get and set column messages.
+    ''' Declare Auto marshals pszText as Unicode on Windows NT-based systems, which matches them.
+    ''' </summary>
+    Private Const LVM_GETCOLUMN As Integer = (LVM_FIRST + 95)
+    Private Const LVM_SETCOLUMN As Integer = (LVM_FIRST + 96)
+
+    Private objMwTemporaryNew As NewTemporaryMW
+    Private objSearchEventArgs As Search.SearchEventArgs
+    Private m_objScriptCollection As ScriptCollection
+
+    Public Declare Auto Function SendMessage Lib "user32.dll" (ByVal hWnd As IntPtr, ByVal Message As Integer, ByVal wParam As Integer, ByRef objLVCOLUMN As LV_COLUMN) As Integer
+
+    Private arrColumnsHidden As New ArrayList
+    Private colheaders() As String
+
+    Sub New()
+        InitializeComponent()
+        BuildScreen()
+
+    End Sub
+
+    Private Sub BuildScreen()
+
+        ''BUILD EXCHANGE COMBO
+        UtilitiesHelper.UtilityEMS.FillExchangeCombo(cboExchange, True)
+
+        'BUILD SEGMENT COMBO
+        UtilitiesHelper.UtilityEMS.FillSegmentCombo(cboSegment, True, False)
+
+        'BUILD MARKET COMBO
+        UtilitiesHelper.UtilityEMS.FillMarketCombo(cboMarket, True)
+
+        ' Changing the selected exchange raises cboExchange.SelectedIndexChanged, so
+        ' SetComboSource refills market and segment here, before Load runs.
+        UtilitiesHelper.UtilityEMS.SetExchangeId(cboExchange, UtilitiesHelper.UtilityEMS.GetExchangeId(General.DEFAULT_EXCHANGE))
+
+    End Sub
+
+    Public Sub FillListView()
+
+        Dim strparam(9) As String
+        Dim strvalue(9) As String
+        ' The history request sends exchange, market and segment in that order, under different
+        ' keys. It sends no group value, because cboGroupSeries is disabled while history is
+        ' checked. The current-day request sends exchange, segment and market. Unused slots in
+        ' both arrays stay Nothing.
+        If chkhistory.Checked Then
+            strparam(0) = HTTPRequestHelper.HTTPParams.Ticker
+            strvalue(0) = Ticker.Ticker.C_Top
+
+
+            ''History
+            strparam(1) = Ticker.Ticker.C_History
+
+            ' chkhistory_CheckedChanged checks radioWeekly whenever history is turned on, so one
+            ' of these branches always matches.
+            If radioWeekly.Checked = True Then
+                strvalue(1) = Ticker.Ticker.C_WEEKLY
+            ElseIf RadioMonthly.Checked = True Then
+                strvalue(1) = Ticker.Ticker.C_MONTH
+            ElseIf RadioQuaterly.Checked = True Then
+                strvalue(1) = Ticker.Ticker.C_QUATERLY
+            ElseIf RadioYearly.Checked = True Then
+                strvalue(1) = Ticker.Ticker.C_Year
+            End If
+
+
+            strparam(2) = CommandParameters.MOSTACTIVE_EXCHANGE
+            strvalue(2) = UtilitiesHelper.UtilityEMS.GetExchangeId(cboExchange)
+
+            strparam(3) = Ticker.Ticker.C_Market
+
+            strvalue(3) = UtilitiesHelper.UtilityEMS.GetMarketId(cboMarket)
+
+
+            strparam(4) = Ticker.Ticker.C_Segment
+
+            strvalue(4) = UtilitiesHelper.UtilityEMS.GetSegmentId(cboSegment)
+
+
+            strparam(5) = Ticker.Ticker.C_TOP
+            strvalue(5) = CboTop.Text
+
+            strparam(6) = Ticker.Ticker.C_High
+            strvalue(6) = Me.tbhigh.Text
+
+            strparam(7) = Ticker.Ticker.C_Low
+            strvalue(7) = Me.tbLow.Text
+
+        Else
+
+            'FILLING EXCHANGE VALUE
+            strparam(0) = MostActiveByVolumeBean.f_ExId
+            strvalue(0) = UtilitiesHelper.UtilityEMS.GetExchangeId(cboExchange)
+
+            'FILLING SEGEMENT VALUE
+            strparam(1) = MostActiveByVolumeBean.f_SegmentId
+            strvalue(1) = UtilitiesHelper.UtilityEMS.GetSegmentId(cboSegment)
+
+            'FILLING MARKET VALUE
+            strparam(2) = MostActiveByVolumeBean.f_Market
+            strvalue(2) = UtilitiesHelper.UtilityEMS.GetMarketId(cboMarket)
+
+            'FILLING GROUP VALUE
+            strparam(3) = Constants.MostActiveByVolumeBean.GROUP
+            strvalue(3) = cboGroupSeries.Text
+
+            'FILLING top VALUE
+            strparam(4) = Ticker.Ticker.C_TOP
+            strvalue(4) = CboTop.Text
+
+            'FILLING high VALUE
+            strparam(5) = Ticker.Ticker.C_High
+            strvalue(5) = Me.tbhigh.Text
+
+            'FILLING low VALUE
+            strparam(6) = Ticker.Ticker.C_Low
+            strvalue(6) = Me.tbLow.Text
+        End If
+        Dim dlgResponseReturned As New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf OnListFill)
+        Try
+            If (chkhistory.Checked) Then
+                UtilitiesHelper.MakeHTTPRequest(Ticker.Ticker.C_GET_TICKER_HISTORY_DATA, strparam, strvalue, False, dlgResponseReturned, False, General.C_DEFAULT_ZALVITRO_NSE)
+
+            Else
+
+
+                UtilitiesHelper.MakeHTTPRequest(MostActiveByVolumeBean.SERVLET_NAME_LIST_MOSTACTIVE_BY_VOLUME, strparam, strvalue, False, dlgResponseReturned, False, General.C_DEFAULT_ZALVITRO_NSE)
+            End If
+
+        Catch ex As Exception
+            CommonDialog.MyMessage.Show(ex.Message, UtilitiesHelper.C_ERROR, Text, CommonDialog.CustomDialogIcons.Exclamation)
+        End Try
+
+    End Sub
+
+    Private Sub chkhistory_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkhistory.CheckedChanged
+
+        If chkhistory.Checked Then
+            grphistory.Enabled = True
+
+            radioWeekly.Checked = True
+            cboGroupSeries.Enabled = False
+        Else
+            grphistory.Enabled = False
+            cboGroupSeries.Enabled = True
+
+        End If
+        ' Switching mode changes which service FillListView calls, so the list is flagged for a
+        ' column change. The context menu is offered only in current-day mode.
+        Me.ctlInheritedList.ColumnsChanged = True
+
+        Me.ctlInheritedList.ShowContextMenu = Not chkhistory.Checked
+    End Sub
+
+    Private Sub OnListFill(ByVal strResponseLine As String)
+
+        System.Windows.Forms.Control.CheckForIllegalCrossThreadCalls = False
+        Me.ctlInheritedList.ClearObjects()
+
+        Dim oRecord As New RecordSplitter.RecordHelper(strResponseLine)
+        '*******************************
+        '0 = Success 1 = Error
+        '*******************************
+        If Convert.ToInt16(oRecord.getField(0, 0)) = 0 Then
+            Me.ctlInheritedList.SetMessage(strResponseLine)
+            ' Hidden columns are cleared before the layout is restored, so every listed column
+            ' gets its saved width.
+            Me.arrColumnsHidden.Clear()
+            ResetColumns()
+            ' Headers are read from the list only if ResetColumns did not set them from the layout
+            ' file.
+            If Me.colheaders Is Nothing Then
+                Me.colheaders = Me.ctlInheritedList.GetColumnHeaders
+
+            End If
+        Else
+            CommonDialog.MyMessage.Show(oRecord.getField(0, 1), UtilitiesHelper.C_ERROR, Text, CommonDialog.CustomDialogIcons.Warning)
+        End If
+
+    End Sub
+
+    ' Purpose           : form load event 
+    ' Accepts           : object, eventrgs
+    ' Returns           : none 
+    Private Sub OnLoad(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+
+        Me.ctlInheritedList.ScreenId = Constants.ScreenConstants.SCREEN_LIST_MOSTACTIVEBYVOLUME
+        ' This first request is built before CboTop, tbhigh and tbLow get their defaults below, so
+        ' it uses the controls' values as they stand at this point.
+        FillListView()
+        lblGroupSeries.Visible = False
+        cboGroupSeries.Visible = False
+        ' If FindString finds no match it returns -1, which leaves CboTop with no selection.
+        CboTop.SelectedIndex = CboTop.FindString(Constants.MostActiveByVolumeBean.EQUITY)
+        UtilitiesHelper.SetLines(Me, Me.pnlSearch, General.ApplicationName, 3, Me.ctlInheritedList, Me.dockmanger)
+        cboGroupSeries.SelectedValue = 0
+        Me.tbhigh.Text = Ticker.Ticker.C_B_YEAR
+        Me.tbLow.Text = Ticker.Ticker.C_B_YEAR
+
+    End Sub
+
+    ' Purpose           : Get Data button click to fill the list for the selected combos
+    ' Accepts           : object, EventArgs
+    ' Returns           : none
+    Private Sub OnFindMostActiveByVolumeClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnFind.Click
+
+        FillListView()
+
+    End Sub
+
+    Private Sub OnCloseClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnClose.Click
+        Close()
+    End Sub
+
+    Private Sub OnColumnResizePositionComplete() Handles ctlInheritedList.ColumnResizePositionComplete
+        ' The saved layout is not restored for these user types. The same flags choose the series
+        ' source in OnMarketSelectionChanged.
+        If Not BoltGlobals.IsRaldaRiaUser AndAlso Not BoltGlobals.isWeldaVel Then
+            ResetColumns()
+        End If
+    End Sub
+
+    Private Sub SetComboSource(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboExchange.SelectedIndexChanged
+
+        UtilitiesHelper.UtilityEMS.OnExchangesChanged(cboExchange, cboMarket, cboSegment, True, Nothing, False)
+    End Sub
+
+    ' Purpose           : Market selection changed, fills the segments and the group/series combo
+    ' Accepts           : object, EventArgs
+    ' Returns           : nothing
+    Private Sub OnMarketSelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboMarket.SelectedIndexChanged
+
+
+        UtilitiesHelper.UtilityEMS.OnMarketChanged(cboExchange, cboMarket, cboSegment, False, Nothing, False)
+
+        ' The old group or series list is dropped first. The combo stays visible only for the
+        ' equity market, and is filled only for the two exchanges named below.
+        cboGroupSeries.DataSource = Nothing
+        If Not cboMarket.Text.Equals(Constants.MostActiveByVolumeBean.EQUITY) Then
+            lblGroupSeries.Visible = False
+            cboGroupSeries.Visible = False
+        Else
+            lblGroupSeries.Visible = True
+            cboGroupSeries.Visible = True
+            If cboExchange.Text.Equals(Constants.MostActiveByVolumeBean.CANADA) Then
+
+                lblGroupSeries.Text = Constants.MostActiveByVolumeBean.GROUP
+                cboGroupSeries.DataSource = BoltGlobals.gExchanges.GetDistinctGroup(Constants.General.EX_ZALVITRO_VALUE, Constants.General.MKT_EQUITY_VALUE, True, True)
+            ElseIf cboExchange.Text.Equals(Constants.MostActiveByVolumeBean.HongKong) Then
+                lblGroupSeries.Text = Constants.MostActiveByVolumeBean.SERIES
+                If (BoltGlobals.IsRaldaRiaUser OrElse BoltGlobals.isWeldaVel) Then
+                    cboGroupSeries.DataSource = BoltGlobals.gSystems.GetDistinctSeries(False)
+                Else
+                    cboGroupSeries.DataSource = BoltGlobals.gExchanges.GetDistinctSeries(False)
+                End If
+
+            End If
+
+        End If
+
+    End Sub
+
+
+    Private Sub createMW(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCreateMW.Click
+        CreateTempMW()
+
+
+    End Sub
+
+    Private Sub CreateTempMW()
+
+        If Me.ctlInheritedList.Items.Count > 0 Then
+            FillScriptCollection()
+
+            ' A temporary market watch opens only if at least one selected row resolved to a
+            ' script. Its title is the title constant followed by the exchange name.
+            If Not m_objScriptCollection Is Nothing AndAlso m_objScriptCollection.Count > 0 Then
+                objSearchEventArgs = New Search.SearchEventArgs(m_objScriptCollection, Nothing, Constants.ScreenConstants.SCREEN_LIST_MOSTACTIVEBYVOLUME)
+                objMwTemporaryNew = New NewTemporaryMW(Constants.MostActiveByVolumeBean.MOSTACTIVEBYVOLUME_MAINTITLE + Me.cboExchange.Text, objSearchEventArgs, MyColorConfiguration.H_ListMostActiveByVolume_Foreground, False, False, True)
+
+            End If
+        End If
+
+    End Sub
+
+
+    Private Sub FillScriptCollection()
+
+        Dim objScriptInfo As Utilities.IScript
+        Dim strExchangeCode As String
+        Dim strScriptCode As String
+        Dim strMarketCode As String
+        Dim strScriptMarketCode As String
+
+
+        Dim ArrScriptCollect As New ArrayList
+        Dim strExch() As String
+        Dim strMark() As String
+        Dim strSymbol() As String
+        strExch = Me.ctlInheritedList.GetAllTheSelectedValues(CType(MyBase.GetValue(KeyMaps.KeyMapConstants.EXCHANGE, Constants.ScreenConstants.SCREEN_LIST_MOSTACTIVEBYVOLUME), KeyMaps.FormColumnMap).ActualColumnName)
+        strMark = Me.ctlInheritedList.GetAllTheSelectedValues(Ticker.Ticker.C_Market)
+        strSymbol = Me.ctlInheritedList.GetAllTheSelectedValues(CType(MyBase.GetValue(KeyMaps.KeyMapConstants.TOKEN, Constants.ScreenConstants.SCREEN_LIST_MOSTACTIVEBYVOLUME), KeyMaps.FormColumnMap).ActualColumnName)
+        m_objScriptCollection = New Utilities.ScriptCollection
+        ' GetAllTheSelectedValues gives one entry per selected row. A Nothing first entry means no
+        ' row is selected. m_objScriptCollection is already a new empty collection, so
+        ' CreateTempMW then opens nothing.
+        If strExch(0) Is Nothing OrElse strMark(0) Is Nothing OrElse strSymbol(0) Is Nothing Then
+            CommonDialog.MyMessage.Show(MSG_SELECT_ROWS, UtilitiesHelper.C_ERROR, Me.Text, CommonDialog.CustomDialogIcons.Warning)
+            Exit Sub
+        End If
+
+        ' The three arrays are indexed together, so they must hold one entry per selected row in
+        ' the same order. Rows with a blank exchange, market or token are skipped.
+        For i As Integer = 0 To strExch.Length - 1
+            If Not strExch(i).Trim.Length = 0 AndAlso Not strMark(i).Trim.Length = 0 AndAlso Not strSymbol(i).Trim.Length = 0 Then
+                strExchangeCode = UtilitiesHelper.UtilityEMS.GetExchangeId(strExch(i).Trim)
+                strMarketCode = UtilitiesHelper.UtilityEMS.GetMarketId(strMark(i))
+                strScriptCode = strSymbol(i).Trim
+                ' The key joins token, exchange id and market id, for example 500, 1 and 2. The
+                ' same instrument selected twice is added only once.
+                strScriptMarketCode = strScriptCode + CMD_PARAM_SEPERATOR + strExchangeCode + CMD_PARAM_SEPERATOR + strMarketCode
+                If Not ArrScriptCollect.Contains(strScriptMarketCode) Then
+                    ArrScriptCollect.Add(strScriptMarketCode)
+                    ' A non-numeric exchange id, token or market id throws here, and nothing in
+                    ' this method catches it. Ids with no matching script are skipped.
+                    objScriptInfo = BoltGlobals.gExchanges.GetScript(CInt(strExchangeCode), CLng(strScriptCode), CInt(strMarketCode))
+                    If Not objScriptInfo Is Nothing Then
+                        m_objScriptCollection.Add(objScriptInfo)
+                    End If
+                End If
+            End If
+        Next
+
+    End Sub
+
+    ''' <summary>
+    ''' Returns the name it is given, unchanged. The column lookups in FillScriptCollection call
+    ''' MyBase.GetValue, not this method.
+    ''' </summary>
+    Public Overloads Function GetValue(ByVal pstrName As String) As Object Implements IBaseForm.GetValue
+
+
+        Return pstrName
+
+    End Function
+
+    Private Sub ResetColumns()
+        ' Each user gets a separate layout file: startup folder, slash, user id, then the file
+        ' name constant.
+        Dim FilePath As String = Application.StartupPath & UtilitiesHelper.C_DIR_SLASH & CType(UtilitiesHelper.UserId, String) & MOSTBUYBYVALUE_FILENAME
+        Dim SR As StreamReader
+        Try
+            If File.Exists(FilePath) Then
+                SR = New StreamReader(FilePath)
+
+                Dim Str As String = SR.ReadLine()
+                ' Only the first line of the layout file is read. A line equal to Ticker.C_General
+                ' keeps the current layout. Otherwise the line holds columns separated by '|' and
+                ' fields separated by ','. Field 0 is the header text, matched trimmed and
+                ' case-insensitively. Field 1 is the display order and field 2 is the width.
+                ' Entries with fewer than 4 fields are skipped. Example:
+                ' "Symbol,0,80,x|Volume,1,120,x".
+                If Not Str Is Nothing AndAlso Str.Trim <> Ticker.Ticker.C_General Then
+                    Dim arr As String() = Str.Split("|"c)
+                    If arr.Length > 0 Then
+
+                        Dim arcolumns As New ArrayList
+                        'Enable list view updation
+                        Me.ctlInheritedList.BeginUpdate()
+
+                        For Each COLUMN As String In arr
+                            Dim ActColumn As String() = COLUMN.Split(New Char() {","c})
+                            If ActColumn.Length < 4 Then
+                                Continue For
+                            End If
+                            For Each header As ColumnHeader In Me.ctlInheritedList.Columns
+                                If ActColumn(0).Trim.ToUpper = header.Text.Trim.ToUpper Then
+
+                                    Dim lvcol As LV_COLUMN
+                                    lvcol = New LV_COLUMN
+                                    lvcol.mask = LVCF_ORDER
+                                    lvcol.iOrder = CType(ActColumn(1), Integer)
+                                    ' Only LVCF_ORDER is in the mask, so this message changes the
+                                    ' column's display position and nothing else. The width is set
+                                    ' separately below. wParam is header.Index, the column's
+                                    ' creation index, which stays the same when the user drags
+                                    ' columns.
+                                    Dim SR1 As Boolean = SendMessage(Me.ctlInheritedList.Handle, LVM_SETCOLUMN, header.Index, lvcol)
+                                    If Not arrColumnsHidden.Contains(header.Text) Then
+
+                                        header.Width = CType(ActColumn(2), Integer)
+                                    Else
+                                        header.Width = 0
+                                    End If
+                                    arcolumns.Add(header.Text)
+                                    Exit For
+
+                                End If
+                            Next
+                        Next
+                        'reflowing screen as all the columns are inserted now end updatation/invalidate the content. 
+                        Me.ctlInheritedList.EndUpdate()
+                        ' colheaders now lists only the headers found in the file, in file order.
+                        Me.colheaders = arcolumns.ToArray(GetType(String))
+                    End If
+                End If
+                SR.Close()
+                SR = Nothing
+            Else
+                ' If the user has no layout file yet, the shared default is copied to the per-user
+                ' path and the method runs again to read it. Any exception, such as a failed copy
+                ' or a non-numeric order or width, ends the method silently and leaves the layout
+                ' as it was.
+                File.Copy(Application.StartupPath & MOSTBUYBYVALUE_FILENAME, FilePath)
+
+                ResetColumns()
+            End If
+
+        Catch ex As Exception
+
+        End Try
+
+    End Sub
+    ''' <summary>
+    ''' Only zeroes the width of columns named in arrColumnsHidden. Other widths are untouched.
+    ''' </summary>
+    Private Sub ShowHiddenColumns()
+
+        If Not Me.arrColumnsHidden Is Nothing AndAlso Me.arrColumnsHidden.Count > 0 Then
+            For Each header As ColumnHeader In Me.ctlInheritedList.Columns
+                If Me.arrColumnsHidden.Contains(header.Text) Then
+                    header.Width = 0
+                End If
+            Next
+        End If
+
+    End Sub
+
+    Private Sub OnTextBoxKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles tbhigh.KeyDown
+        If IsNumeric(tbhigh.Text) Then
+            Dim iIncrValue As Double = 0.05
+
+            ''change the text by accordingly, if ok incr. value is valid else set to default value
+            Try
+                Dim dblTBValue As Double
+                If tbhigh.Text.Trim.Length = 0 OrElse tbhigh.Text.Trim = General.C_MARKET_PERCENTAGE Then
+                    dblTBValue = 0
+                Else
+                    dblTBValue = CType(tbhigh.Text, Double)
+                End If
+
+                If iIncrValue > 0 AndAlso e.KeyCode = Keys.Down Then
+                    '' -   then change the textbox value to the lesser value only,and chages should
+                    '' decrement the textbox value, checking done to reduce extra conversion
+                    If Not dblTBValue = iIncrValue Then
+                        tbhigh.Text = CType(dblTBValue - iIncrValue, String)
+                    End If
+                    If dblTBValue < 0 Then
+                        tbhigh.Text = C_DEFAULT_TBOX_HIGH
+                    End If
+
+                ElseIf iIncrValue > 0 AndAlso e.KeyCode = Keys.Up Then
+                    '' - then change the textbox value to the lesser value only
+                    '' increment the tb value
+                    tbhigh.Text = CType(dblTBValue + iIncrValue, String)
+
+
+                ElseIf e.KeyCode = Keys.Delete Then
+                    e.Handled = True
+                End If
+
+            Catch objExcep As Exception
+                Infrastructure.Logger.WriteLog(C_TEXT_BOX_KEYED_DOWN & objExcep.Message)
+                Infrastructure.Logger.WriteLog(C_INCR_VALUE & CType(iIncrValue, String))
+            End Try
+        End If
+
+    End Sub
+
+    Private Sub tbLow_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles tbLow.KeyDown
+
+
+        If IsNumeric(tbLow.Text) Then
+            Dim iIncrValue As Double = 0.05
+
+            ''change the text by accordingly, if ok incr. value is valid else set to default value
+            Try
+                Dim dblTBValue As Double
+                If tbLow.Text.Trim.Length = 0 OrElse tbLow.Text.Trim = General.C_MARKET_PERCENTAGE Then
+                    dblTBValue = 0
+                Else
+                    dblTBValue = CType(tbLow.Text, Double)
+                End If
+
+                If iIncrValue > 0 AndAlso e.KeyCode = Keys.Down Then
+                    '' -   then change the textbox value to the lesser value only,and changes should
+                    '' decrement the textbox value, checking done to reduce extra conversion
+                    If Not dblTBValue = iIncrValue Then
+                        tbLow.Text = CType(dblTBValue - iIncrValue, String)
+                    End If
+                    If dblTBValue < 0 Then
+                        tbLow.Text = C_DEFAULT_TBOX_HIGH
+                    End If
+
+                ElseIf iIncrValue > 0 AndAlso e.KeyCode = Keys.Up Then
+                    '' - then change the textbox value to the lesser value only
+                    '' increment the tb value
+                    tbLow.Text = CType(dblTBValue + iIncrValue, String)
+                ElseIf e.KeyCode = Keys.Delete Then
+                    e.Handled = True
+                End If
+
+            Catch objExcep As Exception
+                Infrastructure.Logger.WriteLog(C_TEXT_BOX_KEYED_DOWN & objExcep.Message)
+                Infrastructure.Logger.WriteLog(C_INCR_VALUE & CType(iIncrValue, String))
+            End Try
+        End If
+    End Sub
+
+End Class

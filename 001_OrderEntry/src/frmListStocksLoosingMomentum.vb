@@ -1,0 +1,114 @@
+Imports System.ComponentModel
+Imports SearchControl
+Imports GUI
+Imports Constants.Messages
+Imports Constants
+Imports UserConfiguration
+Imports Constants.ScreenConstants
+Imports CommonDialog
+Imports Infrastructure
+
+Public Class frmListStocksLoosingMomentum
+    Inherits GUI.cmpForm
+    Implements IBaseForm
+
+#Region " Windows Form Designer generated code "
+
+    Public Sub New()
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+        Init()
+
+    End Sub
+
+#End Region
+    Public Enum Parameters
+        ExchangeId = 0
+        SegmentId = 1
+        Market = 2
+        GROUP = 3
+        Top = 4
+        High = 5
+        Low = 6
+        Size = 7
+    End Enum
+    ''' <summary>
+    ''' Runs from the constructor after InitializeComponent, so the combos already exist.
+    ''' </summary>
+    Private Sub Init()
+        UtilityExh.FillExchangeCombo(cboExchange, True)
+        UtilityExh.FillMarketCombo(cboMarket, True)
+        UtilityExh.FillSegmentCombo(cboSegment, True, False)
+        UtilityExh.SetExchangeId(cboExchange, UtilityExh.GetExchangeId(DefaultExchange))
+    End Sub
+    Public Sub FillListView()
+        ' Indexes 0 to 2 and 4 match the Parameters values. Each name and its value must share an
+        ' index. Slots 3 and 6 to 9 are left Nothing.
+        Dim strFields(9) As String
+        Dim strFieldsValue(9) As String
+        strFields(0) = ConstantsFieldName.FIELD_EXCHANGE_ID
+        strFieldsValue(0) = UtilityExh.GetExchangeId(cboExchange)
+        strFields(1) = ConstantsFieldName.FIELD_SEGMENT_ID
+        strFieldsValue(1) = UtilityExh.GetSegmentId(cboSegment)
+        strFields(2) = ConstantsFieldName.FIELD_MARKET_ID
+        strFieldsValue(2) = UtilityExh.GetMarketId(cboMarket)
+        strFields(4) = "Top"
+        strFieldsValue(4) = CboTop.Text
+        strFields(5) = ConstantsFieldName.FIELD_SCREEN_ID
+        strFieldsValue(5) = SCREEN_LIST_GUIDES
+        Dim hndRequest As Object
+        hndRequest = New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf FillListViewRespone)
+
+        Try
+            NewRequest(API_REALTIME_PROXY, strFields, strFieldsValue, False, hndRequest, False, "List_OrdersSummary")
+        Catch ex As Exception
+            CommonDialog.MyMessage.Show(ex.Message, ERROR_TITLE, Me.Text, CommonDialog.CustomDialogIcons.DarkError)
+        End Try
+    End Sub
+    Private Sub FillListViewRespone(ByVal strResult As String)
+        Control.CheckForIllegalCrossThreadCalls = False
+        ' The grid is cleared before the status check, so a failed reply leaves it empty.
+        ctlInheritedList.ClearObjects()
+        Dim RecordParser As New RecordSplitter.RecordHelper(strResult)
+        ' The first field of the first record is the status. Zero hands the whole reply to the
+        ' list; any other value shows field 1 as a warning. A non-numeric status throws here,
+        ' outside any Try.
+        If Convert.ToInt16(RecordParser.getField(0, 0)) = 0 Then
+            ctlInheritedList.SetMessage(strResult)
+        Else
+            CommonDialog.MyMessage.Show(RecordParser.getField(0, 1), ERROR_TITLE, Me.Text, CommonDialog.CustomDialogIcons.Warning)
+        End If
+    End Sub
+    Private Sub frmGuideListStocksLoosingMomentum_load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' This replaces the ScreenId of "5" set in the designer.
+        Me.ctlInheritedList.ScreenId = ScreenConstants.SCREEN_LIST_MOSTACTIVEBYVALUE
+        Me.FillListView()
+        ' FillListView has already sent the first request by this point, so this default of 15
+        ' only applies from the next Find.
+        CboTop.SelectedIndex = CboTop.FindString("15")
+        SetTheLastVarientOfModule(Me, pnlSearch, "Stocks/Securities/Must Sell", 3, ctlInheritedList, dockmanger)
+    End Sub
+
+    Private Sub btnFind_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFind.Click
+        FillListView()
+    End Sub
+
+    Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
+        Me.Close()
+    End Sub
+
+    Private Sub cboExchange_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboExchange.SelectedIndexChanged
+        UtilityExh.OnExchangesChanged(cboExchange, cboMarket, cboSegment, True, Nothing, False)
+    End Sub
+    Private Sub cboMarket_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboMarket.SelectedIndexChanged
+        UtilityExh.OnMarketChanged(cboExchange, cboMarket, cboSegment, False, Nothing, False)
+    End Sub
+
+    Public Function GetValue(ByVal pstrName As String) As Object Implements IBaseForm.GetValue
+        ' Returns the given name unchanged; no form value is read.
+        Return pstrName
+    End Function
+End Class

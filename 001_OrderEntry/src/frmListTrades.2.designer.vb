@@ -1,0 +1,4 @@
+Partial Class frmListTrades
+    Inherits GUI.cmpForm
+
+End Class

@@ -1,0 +1,55 @@
+Partial Class frmOptionAid
+    Inherits GUI.cmpForm
+
+    Friend WithEvents LinkLabel1 As System.Windows.Forms.LinkLabel
+    Friend WithEvents TableLayoutPanel4 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lblOptionFilter As GUI.cmpLabel
+    Friend WithEvents cmbOptionFilter As GUI.cmpCombobox
+    Friend WithEvents cmbActionList As GUI.cmpCombobox
+    Friend WithEvents cmpPanel1 As GUI.cmpPanel
+    Friend WithEvents btnStrike As GUI.cmpButton
+    Friend WithEvents txtStrikeLabel As GUI.cmpTextbox
+    Friend WithEvents lblAction As GUI.cmpLabel
+    Friend WithEvents gpgFilterByUnderlier As GUI.cmpGroupBox
+    Friend WithEvents rdbThisUnderlier As System.Windows.Forms.RadioButton
+    Friend WithEvents rdbNotThisUnderlier As System.Windows.Forms.RadioButton
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents lblPctOfDailyLosing As GUI.cmpLabel
+    Friend WithEvents lblSpecificExchange As System.Windows.Forms.Label
+    Friend WithEvents lblSpecificLocalAsset As GUI.cmpLabel
+    Friend WithEvents gpgExitWhenPriceHit As GUI.cmpGroupBox
+    Friend WithEvents rdbLowerThan As System.Windows.Forms.RadioButton
+    Friend WithEvents rdbHigherThan As System.Windows.Forms.RadioButton
+    Private WithEvents Chart3 As System.Windows.Forms.DataVisualization.Charting.Chart
+    Private WithEvents Chart2 As System.Windows.Forms.DataVisualization.Charting.Chart
+    Private WithEvents Chart1 As System.Windows.Forms.DataVisualization.Charting.Chart
+    Private WithEvents Chart4 As System.Windows.Forms.DataVisualization.Charting.Chart
+    Friend WithEvents TabPage4 As GUI.cmpTabPage
+    Friend WithEvents TableLayoutMiddle4 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents gpgOptionPosOnMetaAsset As GUI.cmpGroupBox
+    Friend WithEvents TableLayoutPanel11 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lblSpecificCurrency As GUI.cmpLabel
+    Friend WithEvents nupPctOfDailyLosing As System.Windows.Forms.NumericUpDown
+    Friend WithEvents tbrPctOfDailyLosing As System.Windows.Forms.TrackBar
+    Friend WithEvents btnExpiration As GUI.cmpButton
+    Friend WithEvents LinkLabel2 As System.Windows.Forms.LinkLabel
+    Friend WithEvents nupUnderlyingAssetId As System.Windows.Forms.NumericUpDown
+    Friend WithEvents tbrUnderlyingAssetId As System.Windows.Forms.TrackBar
+    Friend WithEvents tbrStrikeLabel As System.Windows.Forms.TrackBar
+    Friend WithEvents nupStrikeLabel As System.Windows.Forms.NumericUpDown
+    Friend WithEvents lblStrike As GUI.cmpLabel
+    Friend WithEvents lblPutOrCall As GUI.cmpLabel
+    Friend WithEvents txtStrike As GUI.cmpTextbox
+    Friend WithEvents txtPutOrCall As GUI.cmpTextbox
+    Friend WithEvents lblExpiration As GUI.cmpLabel
+    Friend WithEvents lblUnderlyingAssetId As GUI.cmpLabel
+    Friend WithEvents nupPutOrCall As System.Windows.Forms.NumericUpDown
+    Friend WithEvents tbrPutOrCall As System.Windows.Forms.TrackBar
+    Friend WithEvents gpbRelevantPosOnly As GUI.cmpGroupBox
+    Friend WithEvents rdbCurrentPosOnly As System.Windows.Forms.RadioButton
+    Friend WithEvents rdbAddPos As System.Windows.Forms.RadioButton
+    Friend WithEvents lblPtsFromDailyLow As GUI.cmpLabel
+    Friend WithEvents lblAddPosType As GUI.cmpLabel
+    Friend WithEvents lblPtsFromDailyHigh As GUI.cmpLabel
+    Friend WithEvents lblRelevantPos As GUI.cmpLabel
+End Class

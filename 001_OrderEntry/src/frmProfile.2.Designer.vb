@@ -1,0 +1,63 @@
+Partial Class frmProfile
+    Inherits GUI.cmpForm
+
+    Friend WithEvents txtID As GUI.cmpTextbox
+    Friend WithEvents lblMaxAllowedEqtyTrdgVal As GUI.cmpLabel
+    Friend WithEvents PnlPanelA As GUI.cmpPanel
+    Friend WithEvents txtCPLoginID As GUI.cmpTextbox
+    Friend WithEvents txtLoginID As GUI.cmpTextbox
+    Friend WithEvents lblFullName As GUI.cmpLabel
+    Friend WithEvents btnLoad As GUI.cmpButton
+    Friend WithEvents txtPassword As GUI.cmpTextbox
+    Friend WithEvents PnlPanelJ As GUI.cmpPanel
+    Friend WithEvents txtClientID As GUI.cmpTextbox
+    Friend WithEvents lblClientID As GUI.cmpLabel
+    Friend WithEvents btnSearch As GUI.cmpButton
+    Friend WithEvents txtClientName As GUI.cmpTextbox
+    Friend WithEvents pnlInterestDetails As GUI.cmpPanel
+    Friend WithEvents lstViewProfile As UserConfiguration.ListRightLimits
+    Friend WithEvents btnEdit As GUI.cmpButton
+    Friend WithEvents btnAdd As GUI.cmpButton
+    Friend WithEvents ButtonDelete As GUI.cmpButton
+    Friend WithEvents ButtonClose As GUI.cmpButton
+    Friend WithEvents MaxScrip As GUI.cmpButton
+    Friend WithEvents pnlMarkToMarket As GUI.cmpPanel
+    Friend WithEvents lstViewCurrDt As UserConfiguration.ListMarkToMarket
+    Friend WithEvents ButtonAddMtm As GUI.cmpButton
+    Friend WithEvents btnEditMtm As GUI.cmpButton
+    Friend WithEvents btnDeleteMtm As GUI.cmpButton
+    Friend WithEvents btnCloseMtm As GUI.cmpButton
+    Friend WithEvents btnEditTradingRights As GUI.cmpButton
+    Friend WithEvents pnlContractSetting As GUI.cmpPanel
+    Friend WithEvents lstViewMaxCont As UserConfiguration.ListContractMargin
+    Friend WithEvents ButtonEditCont As GUI.cmpButton
+    Friend WithEvents ButtonAddMaxCont As GUI.cmpButton
+    Friend WithEvents ButtonDelMaxCont As GUI.cmpButton
+    Friend WithEvents btnCloseMaxCont As GUI.cmpButton
+    Friend WithEvents btnEditMaxCont As GUI.cmpButton
+    Friend WithEvents PnlPanelC As GUI.cmpPanel
+    Friend WithEvents lstViewTrdRt As UserConfiguration.ListTradingRights
+    Friend WithEvents btnCloseTradRt As GUI.cmpButton
+    Friend WithEvents cmbEquitySegment As GUI.cmpCombobox
+    Friend WithEvents cmbScripName As GUI.cmpCombobox
+    Friend WithEvents lblLimitMsg As GUI.cmpLabel
+    Friend WithEvents ButtonProceed As GUI.cmpButton
+    Friend WithEvents ButtonCancel As GUI.cmpButton
+    Friend WithEvents ButtonOKLmt As GUI.cmpButton
+    Friend WithEvents ButtonCloseLmt As GUI.cmpButton
+    Friend WithEvents lblErrorData As GUI.cmpLabel
+    Friend WithEvents PnlPanelD As GUI.cmpPanel
+    Friend WithEvents lblMessage As GUI.cmpLabel
+    Friend WithEvents txtRemarks As GUI.cmpTextbox
+    Friend WithEvents btnCancelEdit As GUI.cmpButton
+    Friend WithEvents btnClear As GUI.cmpButton
+    Friend WithEvents PnFullName As GUI.cmpTextbox
+    Friend WithEvents lblFullNameCaption As GUI.cmpLabel
+    Friend WithEvents txtUserName As GUI.cmpTextbox
+    Friend WithEvents lblUserName As GUI.cmpLabel
+    Friend WithEvents btnVerify As GUI.cmpButton
+    Friend WithEvents lblRemark As GUI.cmpLabel
+    Friend WithEvents txtRemark As GUI.cmpTextbox
+    Friend WithEvents TabPageIntDet As GUI.cmpTabControl
+
+End Class

@@ -1,0 +1,947 @@
+Imports GUI
+Imports CommonDialog
+
+Partial Public Class frmProfile
+    Inherits cmpForm
+
+#Region " Member List "
+    ''' <summary>
+    ''' 큊퀪 is set True only by OnNewProfile. 큊퀢 is True after a successful view or edit save.
+    ''' Together they pick the save call and the tab branch.
+    ''' </summary>
+    Private 큊퀪 As Boolean
+    Private 큊퀢 As Boolean
+    ''' <summary>
+    ''' This holds the id of the loaded profile, or empty. 큊퀨 holds its last loaded or saved name.
+    ''' </summary>
+    Private 큊퀊 As String
+    ''' <summary>
+    ''' This holds a parsed response only between parsing and use in view and save.
+    ''' </summary>
+    Private 큊퀥 As RecordSplitter.RecordHelper
+    Private 큊퀨 As String
+#End Region
+
+#Region " Functions "
+    Private Sub SetupChildControls()
+        Me.퀑.GetParentForm = Me
+        Me.퀑.IsMdiChild = True
+        Me.퀑.ProfileVisible = Global.큕.퀭.퀚퀛
+
+        Me.큩.GetParentForm = Me
+        Me.큩.IsMdiChild = True
+        Me.큩.ProfileVisible = Global.큕.퀭.퀚퀛
+
+        Me.큢.GetParentForm = Me
+        Me.큢.IsMdiChild = True
+        Me.큢.ProfileVisible = Global.큕.퀭.퀚퀛
+
+        Me.큯.GetParentForm = Me
+        Me.큯.IsMdiChild = True
+        Me.큯.ProfileVisible = Global.큕.퀭.퀚퀛
+
+        Me.큵.GetParentForm = Me
+        ' Only 큵 also gets the server call and business layer. The others get parent, MDI flag and
+        ' profile visibility.
+        Me.큵.GetDataFromServer = Global.큕.퀭.퀎퀱
+        Me.큵.BusinessLayer = Global.큕.퀭.퀚큙
+        Me.큵.IsMdiChild = True
+        Me.큵.ProfileVisible = Global.큕.퀭.퀚퀛
+    End Sub
+
+    Private Sub frmProfile_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+        Me.큊퀢 = False
+        Me.큊퀪 = False
+        Me.큊퀊 = String.Empty
+        Me.큊퀨 = String.Empty
+        Me.클.Text = String.Empty
+        Me.클.Focus()
+
+        Me.퀀.Enabled = False
+        EnableTabPages(False)
+        ' The form starts with nothing loaded: tabs disabled and, of these buttons, only 퀋
+        ' enabled.
+        Me.퀋.Enabled = True
+        Me.퀳.Enabled = False
+        Me.쿽.Enabled = False
+        Me.큔.Enabled = False
+        Me.큒.Enabled = False
+        Me.크.Enabled = False
+    End Sub
+
+    Private Sub EnableTabPages(ByVal enable As Boolean)
+        Me.쿿.Enabled = enable
+        Me.큮.Enabled = enable
+        Me.퀉.Enabled = enable
+        Me.큦.Enabled = enable
+        Me.큁.Enabled = enable
+
+    End Sub
+
+    Private Shared Sub ClearTextBoxes(ByRef controls As Control.ControlCollection)
+
+        For Each ctrl As Control In controls
+
+            ' This compares the runtime type's full name with the constant, ignoring case and
+            ' outer spaces, so subclasses do not match. Only direct children are visited, not
+            ' nested containers.
+            If ctrl.GetType().ToString.Trim.ToUpper = Constants.General.TYPE_TEXT_BOX.Trim.ToUpper Then
+
+                ctrl.Text = String.Empty
+
+            End If
+
+        Next
+
+    End Sub
+
+    Private Shared Sub EnableTextBoxes(ByRef controls As Control.ControlCollection, ByVal enable As Boolean)
+
+        For Each ctrl As Control In controls
+
+            If ctrl.GetType().ToString.Trim.ToUpper = Constants.General.TYPE_TEXT_BOX.Trim.ToUpper Then
+
+                ctrl.Enabled = enable
+
+            End If
+
+        Next
+
+    End Sub
+
+    Private Sub FillTextBoxes(ByVal panel As Panel)
+
+        For Each ctrl As Control In panel.Controls
+
+            If ctrl.GetType().ToString.Trim.ToUpper = Constants.General.TYPE_TEXT_BOX.Trim.ToUpper Then
+
+                ' The field name is the control name minus its first three characters, so a box
+                ' named "txtName" reads field "Name" of row ROW_DATA_START. A text box name
+                ' shorter than three characters makes Substring throw.
+                ctrl.Text = 큊퀥.getFieldByName(Constants.General.ROW_DATA_START, ctrl.Name.ToString().Substring(3))
+
+            End If
+
+        Next
+
+    End Sub
+
+    Private Function IsValidInput() As Boolean
+
+        ' Both 큒 and 크 must be non-blank after trimming.
+        If Me.큒.Text.Trim() = String.Empty Or Me.크.Text.Trim() = String.Empty Then
+            Return False
+        End If
+
+        Return True
+
+    End Function
+
+    Private Sub AddListColumns()
+
+        Me.큕.Columns.Clear()
+        ' Columns 0 and 2 have zero width, so only the name shows. The id and description stay on
+        ' each item for lookups.
+        Me.큕.Columns.Add(a.fn.퀦퀡(), 0, HorizontalAlignment.Left)
+        Me.큕.Columns.Add(a.fn.퀦퀴(), (Me.큕.Width - 4), HorizontalAlignment.Left)
+        Me.큕.Columns.Add(a.fn.퀦큛(), 0, HorizontalAlignment.Left)
+
+    End Sub
+
+    Private Sub FillProfileList(ByRef records As RecordSplitter.RecordHelper)
+        Me.큕.SuspendLayout()
+        Me.큕.Items.Clear()
+        AddListColumns()
+
+        Dim profileId, profileName, profileDescription As String
+
+        Dim row As Integer
+        ' Row 0 field 2 holds the row count, and data starts at row 1. CInt throws if that field
+        ' is not numeric. Zero or less leaves an empty list with fresh columns.
+        Dim rowCount As Integer = CInt(records.getField(0, 2))
+
+        If rowCount > 0 Then
+
+            ' Add items to the list
+            For row = 1 To rowCount
+
+                profileId = records.getField(row, 0)
+                profileName = records.getField(row, 1)
+                profileDescription = records.getField(row, 2)
+                Me.큕.Items.Add(New ProfileItem(profileId, profileName, profileDescription))
+
+            Next
+
+        End If
+
+        Me.큕.ResumeLayout()
+
+    End Sub
+
+
+#End Region
+
+#Region " Event List "
+    Private Sub OnSearch(ByVal sender As Object, ByVal e As EventArgs)
+
+        ' VB sizes arrays by upper bound, so each holds four slots. Only slot 0 is filled; the
+        ' rest go out as Nothing.
+        Dim names(3) As String
+        Dim values(3) As String
+        Dim response As String = Nothing
+
+        Me.Cursor = Cursors.WaitCursor
+
+        names(0) = Constants.AccesscontrolConstants.PARAMPROFILENAME
+        values(0) = Me.클.Text.Trim()
+
+        Try
+
+            response = Global.큕.퀭.큕(Constants.ProfileBean.SERVLET_SEARCH_PROFILE, names, values, False, Nothing, False, String.Empty)
+
+        Catch ex As Exception
+
+            MyMessage.Show(ex.Message, Global.큕.퀭.쿾퀳, Me.Text, CustomDialogIcons.Warning)
+            Me.Cursor = Cursors.Default
+            Exit Sub
+
+        End Try
+
+        ' The first character is tested against a.fn.큈() and the fourth against a.fn.퀒(). A
+        ' response shorter than four characters makes Substring throw. A 큈 response clears the
+        ' list without a message.
+        If response.Substring(0, 1) <> a.fn.큈() Then
+
+            If response.Substring(3, 1) <> a.fn.퀒() Then
+
+                Dim records As New RecordSplitter.RecordHelper(response)
+                FillProfileList(records)
+
+                If Me.큕.Items.Count > 0 Then
+
+                    Me.퀀.Enabled = True
+                    Me.큕.Focus()
+
+                End If
+
+            Else
+
+                MyMessage.Show(a.fn.퀦퀜(), Global.큕.퀭.쿾퀳, Me.Text, CustomDialogIcons.Information)
+                Me.큕.Items.Clear()
+                Me.퀀.Enabled = False
+
+            End If
+
+        Else
+
+            Me.큕.Items.Clear()
+
+        End If
+
+        ' The search text is cleared after every search that reached the server, whether or not
+        ' rows came back.
+        Me.클.Text = String.Empty
+        Me.Cursor = Cursors.Default
+
+    End Sub
+
+    Private Sub OnViewProfile(ByVal sender As Object, ByVal e As EventArgs)
+
+        Dim names(2) As String
+        Dim values(2) As String
+        Dim item As ProfileItem
+        Dim response As String = Nothing
+
+        If Me.큕.Items.Count <= 0 Then
+
+            Exit Sub
+
+        End If
+        If Me.큕.SelectedItems.Count <= 0 Then
+
+            MyMessage.Show(a.fn.퀦큹(), Global.큕.퀭.쿾퀳, Me.Text, CustomDialogIcons.Information)
+            Exit Sub
+
+        End If
+
+        Me.Cursor = Cursors.WaitCursor
+
+        ' Only the first selected item is viewed.
+        item = Me.큕.SelectedItems.Item(0)
+
+        names(0) = Constants.ProfileBean.f_Id
+        values(0) = item.PFID
+
+        Try
+
+            response = Global.큕.퀭.큕(Constants.ProfileBean.SERVLET_GET_PROFILEDETAILS, names, values, False, Nothing, False, String.Empty)
+
+        Catch ex As Exception
+
+            MyMessage.Show(ex.Message, Global.큕.퀭.쿾퀳, Me.Text, CustomDialogIcons.Warning)
+            Me.큊퀪 = False
+            Me.큊퀢 = False
+            Me.큊퀊 = String.Empty
+            Me.Cursor = Cursors.Default
+            Exit Sub
+
+        End Try
+
+        ' An error response carries its message after the first character. All state is reset and
+        ' the detail boxes are cleared.
+        If response.Substring(0, 1) = a.fn.큈() Then
+
+            Me.Cursor = Cursors.Default
+            MyMessage.Show(response.Substring(1), Global.큕.퀭.쿾퀳, Me.Text, CustomDialogIcons.Warning)
+            Me.큊퀊 = String.Empty
+            Me.큊퀨 = String.Empty
+            Me.큊퀪 = False
+            Me.큊퀢 = False
+            ClearTextBoxes(Me.퀨.Controls)
+            Exit Sub
+
+        End If
+
+        Me.큊퀥 = New RecordSplitter.RecordHelper(response)
+        EnableTabPages(True)
+        FillTextBoxes(Me.퀨)
+        ' 큊퀨 becomes the baseline the tab handlers compare the name box against.
+        Me.큊퀊 = item.PFID
+        Me.큊퀨 = item.PFName
+        Me.큊퀪 = False
+        Me.큊퀢 = True
+        ' This must stay after FillTextBoxes, which reads from 큊퀥.
+        Me.큊퀥 = Nothing
+
+        Me.퀳.Enabled = True
+        Me.쿽.Enabled = True
+        Me.큔.Enabled = True
+
+        Me.Cursor = Cursors.Default
+
+    End Sub
+
+    Private Sub OnNewProfile(ByVal sender As Object, ByVal e As EventArgs)
+
+        Me.큕.SelectedItems.Clear()
+        Me.큊퀪 = True
+        Me.큊퀢 = False
+        Me.크.Enabled = True
+        Me.큒.Enabled = True
+        Me.큒.Focus()
+
+        ClearTextBoxes(Me.퀨.Controls)
+        Me.큊퀊 = String.Empty
+        Me.큊퀨 = String.Empty
+
+        Me.퀳.Enabled = True
+        Me.쿽.Enabled = False
+        Me.퀋.Enabled = False
+        Me.큓.Enabled = False
+        Me.퀀.Enabled = False
+
+    End Sub
+
+    Private Sub OnSaveProfile(ByVal sender As Object, ByVal e As EventArgs)
+
+        Dim names(), values(), response As String
+        response = Nothing
+
+        If IsValidInput() = False Then
+
+            MyMessage.Show(a.fn.퀦퀒(), Global.큕.퀭.쿾퀳, Me.Text, CustomDialogIcons.Warning)
+
+            Exit Sub
+
+        Else
+
+            Me.Cursor = Cursors.WaitCursor
+
+            If Me.큊퀪 Then
+
+                ' A new profile sends only name and description, in slots 0 and 1. Slots 2 and 3
+                ' stay Nothing.
+                ReDim names(3)
+                ReDim values(3)
+
+            Else
+
+                ReDim names(5)
+                ReDim values(5)
+
+                ' An edit also sends id and row state, read from boxes that FillTextBoxes filled
+                ' when the profile was viewed.
+                names(2) = Constants.ProfileBean.f_Id
+                values(2) = Me.큅.Text.Trim()
+
+                names(3) = Constants.ProfileBean.f_RowState
+                values(3) = Me.큥.Text.Trim()
+
+            End If
+
+            names(0) = Constants.ProfileBean.f_Name
+            values(0) = Me.큒.Text.Trim()
+
+            names(1) = Constants.ProfileBean.f_Description
+            values(1) = Me.크.Text.Trim()
+
+            Try
+
+                If Me.큊퀪 = True Then
+
+                    response = Global.큕.퀭.큕(Constants.ProfileBean.SERVLET_ADD_PROFILE, names, values, False, Nothing, False, String.Empty)
+
+                Else
+
+                    If Me.큊퀢 = True Then
+
+                        response = Global.큕.퀭.큕(Constants.ProfileBean.SERVLET_EDIT_PROFILE, names, values, False, Nothing, False, String.Empty)
+
+                    End If
+
+                End If
+
+            Catch ex As Exception
+
+                MyMessage.Show(ex.Message, Global.큕.퀭.쿾퀳, Me.Text, CustomDialogIcons.Warning)
+                Me.Cursor = Cursors.Default
+                Exit Sub
+
+            End Try
+
+            Me.큊퀥 = New RecordSplitter.RecordHelper(response)
+
+            ' Success means the first character of the trimmed response equals a.fn.퀒(). Either
+            ' way, row 0 field 1 is shown as the message.
+            If response.Trim.Substring(0, 1) = a.fn.퀒() Then
+
+                MyMessage.Show(Me.큊퀥.getField(0, 1), Global.큕.퀭.쿾퀳, Me.Text, CustomDialogIcons.Information)
+
+                If Me.큊퀪 Then
+
+                    Me.큊퀢 = False
+                    ' Row 2 of the add response gives the new id in field 0 and the value for 큥 in
+                    ' field 1. The profile is added to the list here, with no new search.
+                    Me.큊퀊 = Me.큊퀥.getField(2, 0)
+                    Me.큥.Text = Me.큊퀥.getField(2, 1)
+                    EnableTextBoxes(Me.퀨.Controls, False)
+                    Me.퀳.Enabled = False
+                    Me.큊퀨 = Me.큒.Text.Trim()
+                    Me.큕.Items.Add(New ProfileItem(Me.큊퀊, Me.큒.Text.Trim(), Me.크.Text.Trim))
+
+                Else
+
+                    ' An edit response with more than two fields in row 0 carries row 2. Otherwise
+                    ' the name box goes back to 큊퀨, so the tab checks see no pending rename.
+                    If Me.큊퀥.numberOfFields(0) > 2 Then
+
+                        Me.큥.Text = Me.큊퀥.getField(2, 0)
+
+                        ' Here we have to find the profile from the List which was selected
+                        For index As Integer = 0 To Me.큕.Items.Count - 1
+
+                            Dim profile As ProfileItem = Me.큕.Items(index)
+
+                            If profile.PFID = Me.큅.Text.Trim Then
+
+                                profile.PFName = Me.큒.Text.Trim()
+                                profile.PFDescription = Me.크.Text.Trim
+
+                                ' ProfileItem setters change only its fields, so the shown
+                                ' subitems are written too. Subitem 1 is the name and 2 the
+                                ' description, as the constructor adds them.
+                                Me.큕.Items(index).SubItems.Item(1).Text = profile.PFName
+                                Me.큕.Items(index).SubItems.Item(2).Text = profile.PFDescription
+
+                            End If
+
+                        Next
+
+                        Me.큊퀨 = Me.큒.Text.Trim()
+
+                    Else
+
+                        Me.큒.Text = Me.큊퀨
+
+                    End If
+
+                    Me.큊퀢 = True
+
+                End If
+
+                EnableTabPages(True)
+                Me.큊퀥 = Nothing
+
+                Me.퀋.Enabled = True
+                Me.쿽.Enabled = True
+
+            Else
+
+                MyMessage.Show(Me.큊퀥.getField(0, 1), Global.큕.퀭.쿾퀳, Me.Text, CustomDialogIcons.Information)
+                Me.퀋.Enabled = False
+                Me.쿽.Enabled = False
+
+            End If
+
+            ' These are re-enabled whatever the save outcome.
+            Me.퀀.Enabled = True
+            Me.큓.Enabled = True
+            Me.클.Enabled = True
+
+            Me.Cursor = Cursors.Default
+
+        End If
+
+    End Sub
+
+    Private Sub OnDeleteProfile(ByVal sender As Object, ByVal e As EventArgs)
+
+        ' Both flags are cleared before the prompt, so declining still leaves no profile in add or
+        ' edit state.
+        Me.큊퀪 = False
+        Me.큊퀢 = False
+
+        If Me.큕.SelectedItems.Count <= 0 Then
+
+            MyMessage.Show(a.fn.퀦큹(), Global.큕.퀭.쿾퀳, Me.Text, CustomDialogIcons.Information)
+            Exit Sub
+
+        End If
+
+        Dim result As CustomDialogResults
+        Dim item As ProfileItem = Me.큕.SelectedItems.Item(0)
+
+        result = MyMessage.Show(a.fn.퀦퀝() & item.PFName, Global.큕.퀭.쿾퀳, Me.Text, CustomDialogButtons.YesNoCancel, CustomDialogIcons.Question)
+
+        ' Only Yes deletes. No and Cancel change nothing besides the flags.
+        If result = CustomDialogResults.Yes Then
+
+            Dim names(2), values(2), response As String
+            response = Nothing
+
+            Me.Cursor = Cursors.WaitCursor
+
+            names(0) = Constants.ProfileBean.f_Id
+            values(0) = item.PFID
+
+            Try
+
+                response = Global.큕.퀭.큕(Constants.ProfileBean.SERVLET_DELETE_PROFILE, names, values, False, Nothing, False, String.Empty)
+
+            Catch ex As Exception
+
+                MyMessage.Show(ex.Message, Global.큕.퀭.쿾퀳, Me.Text, CustomDialogIcons.Warning)
+
+            End Try
+
+            Me.큊퀥 = New RecordSplitter.RecordHelper(response)
+
+            ' A nonzero code in row 0 field 0 keeps the item, and zero removes it. CDbl throws if
+            ' that field is not numeric.
+            If CDbl(Me.큊퀥.getField(0, 0)) <> 0 Then
+
+                MyMessage.Show(Me.큊퀥.getField(0, 1), Global.큕.퀭.쿾퀳, Me.Text, CustomDialogIcons.Warning)
+
+            Else
+
+                MyMessage.Show(Me.큊퀥.getField(0, 1), Global.큕.퀭.쿾퀳, Me.Text, CustomDialogIcons.Information)
+                Me.큕.Items.Remove(item)
+
+            End If
+
+            If Me.큕.Items.Count > 0 Then
+
+                Me.쿽.Enabled = True
+
+            End If
+
+            ClearTextBoxes(Me.퀨.Controls)
+            EnableTabPages(False)
+
+            Me.퀳.Enabled = False
+            Me.큓.Enabled = True
+            Me.퀀.Enabled = True
+            Me.Cursor = Cursors.Default
+
+        End If
+
+    End Sub
+
+    Private Sub OnCancel(ByVal sender As Object, ByVal e As EventArgs)
+
+        Me.큊퀪 = False
+        Me.큊퀢 = False
+
+        Me.큊퀊 = String.Empty
+        Me.큊퀨 = String.Empty
+
+        Me.퀳.Enabled = False
+
+        ClearTextBoxes(Me.퀨.Controls)
+        Me.큒.Enabled = False
+        Me.크.Enabled = False
+
+        Me.퀋.Enabled = True
+        Me.퀀.Enabled = True
+        Me.쿽.Enabled = True
+        Me.큓.Enabled = True
+
+        EnableTabPages(False)
+
+    End Sub
+
+    Private Sub OnProfileListDoubleClick(ByVal sender As Object, ByVal e As EventArgs)
+
+        If Me.큕.SelectedItems.Count = 0 Then
+
+            Exit Sub
+
+        End If
+
+        ' PerformClick raises Click only when 퀀 can be selected, so this does nothing while 퀀 is
+        ' disabled.
+        Me.퀀.PerformClick()
+
+    End Sub
+
+    Private Sub ShowGeneralTab()
+
+        ' With 큊퀪 cleared, the other tab handlers update their controls only if 큊퀢 is True, which
+        ' it is not right after an add.
+        Me.큊퀪 = False
+
+    End Sub
+
+    Private Sub ShowContractMarginTab()
+
+        If Me.큒.Text.Trim() <> Me.큊퀨 Then
+
+            Dim result As CustomDialogResults
+            result = MyMessage.Show(a.fn.퀦퀠(), Global.큕.퀭.쿾퀳, Me.Text, CustomDialogButtons.YesNoCancel, CustomDialogIcons.Question)
+
+            ' Only Cancel restores the saved name and goes on to load the tab. Yes and No both
+            ' return without touching the tab's control.
+            If result = CustomDialogResults.Cancel Then
+
+                Me.큒.Text = Me.큊퀨
+
+            Else
+
+                Exit Sub
+
+            End If
+
+        End If
+
+        Me.Cursor = Cursors.WaitCursor
+
+        ' After an add, 큊퀪 stays True and 큊퀊 holds the id the server returned, so this branch also
+        ' serves a just-saved profile. If neither flag is set, the control is left unchanged.
+        If Me.큊퀪 Then
+
+            Me.큩.ShowContractMargin = True
+            Me.큩.ProfileName = Me.큒.Text.Trim
+            Me.큩.ProfileId = Me.큊퀊
+
+        Else
+
+            If Me.큊퀢 Then
+
+                Me.큩.ShowContractMargin = False
+                Me.큩.ProfileName = Me.큒.Text.Trim
+                Me.큩.ProfileId = Me.큊퀊
+
+            End If
+
+        End If
+
+        Me.Cursor = Cursors.Default
+
+    End Sub
+
+    Private Sub ShowRightsLimitsTab()
+
+        If Me.큒.Text.Trim() <> Me.큊퀨 Then
+
+            Dim result As CustomDialogResults
+            result = MyMessage.Show(a.fn.퀦퀠(), Global.큕.퀭.쿾퀳, Me.Text, CustomDialogButtons.YesNoCancel, CustomDialogIcons.Question)
+
+            If result = CustomDialogResults.Cancel Then
+
+                Me.큒.Text = Me.큊퀨
+
+            Else
+
+                Exit Sub
+
+            End If
+
+        End If
+
+        Me.Cursor = Cursors.WaitCursor
+
+        If Me.큊퀪 Then
+
+            Me.큢.ShowRightsLimits = True
+            Me.큢.ProfileName = Me.큒.Text.Trim()
+            Me.큢.ProfileId = Me.큊퀊
+
+        Else
+
+            If Me.큊퀢 Then
+
+                Me.큢.ShowRightsLimits = False
+                Me.큢.ProfileName = Me.큒.Text.Trim()
+                Me.큢.ProfileId = Me.큊퀊
+
+            End If
+
+        End If
+
+        Me.Cursor = Cursors.Default
+
+    End Sub
+
+    Private Sub ShowTradingRightsTab()
+
+        If Me.큒.Text.Trim() <> Me.큊퀨 Then
+
+            Dim result As CustomDialogResults
+            result = MyMessage.Show(a.fn.퀦퀠(), Global.큕.퀭.쿾퀳, Me.Text, CustomDialogButtons.YesNoCancel, CustomDialogIcons.Question)
+
+            If result = CustomDialogResults.Cancel Then
+
+                Me.큒.Text = Me.큊퀨
+
+            Else
+
+                Exit Sub
+
+            End If
+
+        End If
+
+        Me.Cursor = Cursors.WaitCursor
+
+        If Me.큊퀪 Then
+
+            Me.퀑.ShowTradingRights = True
+            Me.퀑.ProfileName = Me.큒.Text.Trim()
+            Me.퀑.ProfileId = Me.큊퀊
+
+        Else
+            If Me.큊퀢 Then
+
+                Me.퀑.ShowTradingRights = False
+                Me.퀑.ProfileName = Me.큒.Text.Trim()
+                Me.퀑.ProfileId = Me.큊퀊
+
+            End If
+
+        End If
+        Me.Cursor = Cursors.Default
+    End Sub
+
+    Private Sub ShowMarkToMarketTab()
+
+        If Me.큒.Text.Trim() <> Me.큊퀨 Then
+
+            Dim result As CustomDialogResults
+            result = MyMessage.Show(a.fn.퀦퀠(), Global.큕.퀭.쿾퀳, Me.Text, CustomDialogButtons.YesNoCancel, CustomDialogIcons.Question)
+
+            If result = CustomDialogResults.Cancel Then
+
+                Me.큒.Text = Me.큊퀨
+
+            Else
+
+                Exit Sub
+
+            End If
+
+        End If
+
+        Me.Cursor = Cursors.WaitCursor
+
+        If Me.큊퀪 Then
+
+            Me.큯.ShowMarkToMarket = True
+            Me.큯.ProfileName = Me.큒.Text.Trim
+            Me.큯.ProfileId = Me.큊퀊
+
+        Else
+
+            If Me.큊퀢 Then
+
+                Me.큯.ShowMarkToMarket = False
+                Me.큯.ProfileName = Me.큒.Text.Trim
+                Me.큯.ProfileId = Me.큊퀊
+
+            End If
+
+        End If
+
+        Me.Cursor = Cursors.Default
+
+    End Sub
+
+    Private Sub ShowUserConfigurationTab()
+
+        If Me.큒.Text.Trim() <> Me.큊퀨 Then
+
+            Dim result As CustomDialogResults
+            result = MyMessage.Show(a.fn.퀦퀠(), Global.큕.퀭.쿾퀳, Me.Text, CustomDialogButtons.YesNoCancel, CustomDialogIcons.Question)
+
+            If result = CustomDialogResults.Cancel Then
+
+                Me.큒.Text = Me.큊퀨
+
+            Else
+
+                Exit Sub
+
+            End If
+
+        End If
+
+        ' Unlike the other tabs, this one takes 큊퀨 rather than the name box text and ignores 큊퀪
+        ' and 큊퀢. It clears Id and UserId before loading.
+        Me.큵.Id = String.Empty
+        Me.큵.UserId = String.Empty
+        Me.큵.ProfileId = Me.큊퀊
+        Me.큵.ProfileName = Me.큊퀨
+        Me.큵.SetUserConfigurationDetails()
+
+    End Sub
+
+
+    Private Sub OnProfileListKey(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+
+        If Me.큕.SelectedItems.Count = 0 Then
+
+            Exit Sub
+
+        End If
+
+        ' Any key event with a selection, arrow keys included, takes this path.
+        Me.퀀.PerformClick()
+
+    End Sub
+
+    Private Sub OnTabSelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
+
+        If Me.퀞.SelectedTab Is Me.퀺 Then
+
+            ShowGeneralTab()
+
+        ElseIf Me.퀞.SelectedTab Is Me.퀉 Then
+
+            ShowContractMarginTab()
+
+        ElseIf Me.퀞.SelectedTab Is Me.큁 Then
+
+            ShowRightsLimitsTab()
+
+        ElseIf Me.퀞.SelectedTab Is Me.큮 Then
+
+            ShowTradingRightsTab()
+
+        ElseIf Me.퀞.SelectedTab Is Me.큦 Then
+
+            ShowMarkToMarketTab()
+
+        Else
+            ' Every tab page not matched above lands here.
+            ShowUserConfigurationTab()
+
+        End If
+
+    End Sub
+
+    Private Sub frmProfile_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
+
+        Me.Visible = False
+        ' Detaching the handler keeps tab changes during close from running the tab handlers and
+        ' their prompts.
+        RemoveHandler Me.퀞.SelectedIndexChanged, AddressOf OnTabSelectedIndexChanged
+
+    End Sub
+
+    Private Sub OnDeleteButtonEnter(ByVal sender As Object, ByVal e As EventArgs)
+
+        ' 큓 is the accept button only while it has focus, so Enter triggers it only then.
+        Me.AcceptButton = 큓
+
+    End Sub
+
+    Private Sub OnDeleteButtonLeave(ByVal sender As Object, ByVal e As EventArgs)
+
+        Me.AcceptButton = Nothing
+
+    End Sub
+
+#End Region
+
+#Region " Classes "
+    ''' <summary>
+    ''' Text is the id (column 0), and subitems 1 and 2 hold name and description. The setters
+    ''' update only the fields, not those subitems.
+    ''' </summary>
+    Public Class ProfileItem
+        Inherits ListViewItem
+
+#Region " Members "
+        Private m_PFID As String
+        Private m_PFName As String
+
+        Private m_PFDescription As String
+
+#End Region
+
+#Region " Constructor "
+
+        Sub New(ByVal pstrPFId As String, ByVal pstrPFName As String, ByVal pstrPFDesc As String)
+            m_PFID = pstrPFId
+            m_PFName = pstrPFName
+            m_PFDescription = pstrPFDesc
+
+            Me.Text = pstrPFId
+
+            Me.SubItems.Add(pstrPFName)
+            Me.SubItems.Add(pstrPFDesc)
+        End Sub
+
+
+        Public Property PFID() As String
+            Set(ByVal value As String)
+                m_PFID = value
+            End Set
+            Get
+                Return m_PFID
+            End Get
+        End Property
+
+        Public Property PFName() As String
+            Set(ByVal value As String)
+                m_PFName = value
+            End Set
+            Get
+                Return m_PFName
+            End Get
+        End Property
+
+        Public Property PFDescription() As String
+            Set(ByVal value As String)
+                m_PFDescription = value
+            End Set
+            Get
+                Return m_PFDescription
+            End Get
+        End Property
+
+#End Region
+
+    End Class
+#End Region
+
+End Class

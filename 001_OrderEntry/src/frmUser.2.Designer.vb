@@ -1,0 +1,51 @@
+Partial Public Class frmUser
+    Inherits GUI.cmpForm
+
+    Friend WithEvents 큶퀠 As GUI.cmpLabel
+    Friend WithEvents 큶큐 As GUI.cmpLabel
+    Friend WithEvents 큶퀤 As GUI.cmpLabel
+    Friend WithEvents 큶퀛 As GUI.cmpLabel
+    Friend WithEvents 큶퀗 As GUI.cmpLabel
+    Friend WithEvents 큶큂 As GUI.cmpTextbox
+    Friend WithEvents 큶퀧 As GUI.cmpLabel
+    Friend WithEvents 큶큖 As GUI.cmpButton
+    Friend WithEvents 큶퀁 As GUI.cmpButton
+    Friend WithEvents 큶큢 As GUI.cmpLabel
+    Friend WithEvents 큶퀖 As GUI.cmpCheckbox
+    Friend WithEvents 큶큋 As GUI.cmpCheckbox
+    Friend WithEvents 큶퀻 As GUI.cmpLabel
+    Friend WithEvents 큶큟 As GUI.cmpLabel
+    Friend WithEvents 큶퀱 As GUI.cmpLabel
+    Friend WithEvents 큶퀄 As GUI.cmpLabel
+    Friend WithEvents 큶큯 As GUI.cmpLabel
+    Friend WithEvents 큶큇 As GUI.cmpLabel
+    Friend WithEvents 큶퀸 As GUI.cmpLabel
+    Friend WithEvents 큶큍 As GUI.cmpLabel
+    Friend WithEvents 큶퀶 As GUI.cmpLabel
+    Friend WithEvents 큶퀣 As GUI.cmpLabel
+    Friend WithEvents 큶퀮 As GUI.cmpLabel
+    Friend WithEvents 큶큩 As GUI.cmpLabel
+    Friend WithEvents 큶큄 As GUI.cmpLabel
+    Friend WithEvents 큶큏 As GUI.cmpLabel
+    Friend WithEvents 큶큚 As GUI.cmpGroupBox
+    Friend WithEvents 큶퀃 As GUI.cmpCheckbox
+    Friend WithEvents 큶퀼 As GUI.cmpCheckbox
+    Friend WithEvents 큶큀 As GUI.cmpCheckbox
+    Friend WithEvents 큶퀑 As GUI.cmpCheckbox
+    Friend WithEvents 큶큷 As GUI.cmpCheckbox
+    Friend WithEvents 큶퀩 As GUI.cmpCheckbox
+    Friend WithEvents 큶퀨 As GUI.cmpCheckbox
+    Friend WithEvents 큶큫 As GUI.cmpCheckbox
+    Friend WithEvents 큶큧 As GUI.cmpCheckbox
+    Friend WithEvents 큶큑 As GUI.cmpCheckbox
+    Friend WithEvents 큶퀪 As GUI.cmpCheckbox
+    Friend WithEvents 큶퀢 As GUI.cmpCheckbox
+    Friend WithEvents 큶퀊 As GUI.cmpCheckbox
+    Friend WithEvents 큶퀥 As GUI.cmpCheckbox
+    Friend WithEvents 큶퀾 As GUI.cmpCheckbox
+    Friend WithEvents 큶큥 As GUI.cmpCheckbox
+    Friend WithEvents 큶큔 As GUI.cmpCheckbox
+    Friend WithEvents 큶퀳 As GUI.cmpCheckbox
+    Friend WithEvents 큶쿽 As GUI.cmpCheckbox
+    Friend WithEvents 큶크 As GUI.cmpCheckbox
+End Class

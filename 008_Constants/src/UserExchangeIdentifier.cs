@@ -1,0 +1,43 @@
+using System;
+
+namespace Constants
+{
+    /// <summary>
+    /// Field names and paths for a user's identifiers on each exchange.
+    /// </summary>
+    public class UserExchangeIdentifier
+    {
+        public UserExchangeIdentifier()
+        {
+        }
+        public static string f_Id = "Id";
+        public static string f_Exchange = "Exchange";
+        public static string f_Market = "Market";
+        public static string f_Segment = "Segment";
+        public static string f_PinCode = "PinCode";
+        public static string f_BranchCode = "BranchCode";
+        public static string f_ClientId = "ClientId";
+        public static string f_ProgramTrading = "ProgramTrading";
+        public static string f_VendorCode = "VendorCode";
+        public static string f_UserId = "UserId";
+        public static string f_TraderId = "TraderId";
+        public static string f_BrokerId = "BrokerId";
+        public static string f_NnfExchangeId = "NnfExchangeId";
+        public static string f_CreatedBy = "CreatedBy";
+        public static string f_CreatedAt = "CreatedAt";
+        public static string f_LastUpdatedBy = "LastUpdatedBy";
+        public static string f_LastUpdatedAt = "LastUpdatedAt";
+        public static string f_Field1 = "Field1";
+        public static string f_Field2 = "Field2";
+        public static string f_Field3 = "Field3";
+        public static string f_Field4 = "Field4";
+        public static string f_RowState = "RowState";
+        /// <summary>
+        /// The lowercase "i" is part of the member name, so callers must spell it the same way. The
+        /// add path matches URL_ADD_EXCHANGEIDENTIFIER in UserConstants.
+        /// </summary>
+        public static String SERVLET_NAME_ADD_EXCHANGEiDENTIFIER = "/UserManager/addExchangeIdentifier";
+        public static String SERVLET_NAME_FIND_EXCHANGEIDENTIFIER = "/UserManager/findExchangeIdentifier";
+        public static String SERVLET_NAME_DELETE_EXCHANGEiDENTIFIER = "/UserManager/deleteExchangeIdentifier";
+    }
+}

@@ -1,0 +1,71 @@
+namespace Constants
+{
+    /// <summary>
+    /// Column keys for ZALVITRO contract records, all with the BC_ prefix.
+    /// </summary>
+    public class ZALVITROContractBean
+    {
+        public ZALVITROContractBean()
+        {
+        }
+        /// <summary>
+        /// These values are the same strings as in ZALVITROCurrencyContractBean, so a change here needs
+        /// the same change there if both read one column layout.
+        /// </summary>
+        public static string f_Id = "BC_ID";
+        public static string f_Token = "BC_TOKEN";
+        public static string f_InstrumentType = "BC_INSTRUMENT_TYPE";
+        public static string f_ProductId = "BC_PRODUCT_ID";
+        public static string f_ProductType = "BC_PRODUCT_TYPE";
+        public static string f_ProductCode = "BC_PRODUCT_CODE";
+        public static string f_AssetId = "BC_ASSET_ID";
+        public static string f_AssetCode = "BC_ASSET_CODE";
+        public static string f_AssetType = "BC_ASSET_TYPE";
+        public static string f_ScriptId = "BC_SCRIPT_ID";
+        public static string f_SeriesType = "BC_SERIES_TYPE";
+        public static string f_SeriesName = "BC_SERIES_NAME";
+        public static string f_Multiplier = "BC_MULTIPLIER";
+        public static string f_MarketLot = "BC_MARKET_LOT";
+        public static string f_CeilingDepth = "BC_CEILING_DEPTH";
+        public static string f_CallPut = "BC_CALL_PUT";
+        public static string f_OptionStyle = "BC_OPTION_STYLE";
+        public static string f_StrikePrice = "BC_STRIKE_PRICE";
+        /// <summary>
+        /// Near and far month series ids hold the two legs a contract refers to.
+        /// </summary>
+        public static string f_NearMonthSeriesId = "BC_NEAR_MONTH_SERIES_ID";
+        public static string f_FarMonthSeriesId = "BC_FAR_MONTH_SERIES_ID";
+        public static string f_StartDate = "BC_START_DATE";
+        public static string f_ExpiryDate = "BC_EXPIRY_DATE";
+        public static string f_DisplayExpiryDate = "BC_DISPLAY_EXPIRY_DATE";
+        public static string f_ContractMonth = "BC_CONTRACT_MONTH";
+        public static string f_DecimalLocator = "BC_DECIMAL_LOCATOR";
+        public static string f_SeriesCode = "BC_SERIES_CODE";
+        public static string f_SettlementType = "BC_SETTLEMENT_TYPE";
+        public static string f_PqFactor = "BC_PQ_FACTOR";
+        public static string f_TickSize = "BC_TICK_SIZE";
+        public static string f_CreatedBy = "BC_CREATED_BY";
+        public static string f_CreatedAt = "BC_CREATED_AT";
+        public static string f_LastUpdatedBy = "BC_LAST_UPDATED_BY";
+        public static string f_LastUpdatedAt = "BC_LAST_UPDATED_AT";
+        public static string f_Field1 = "BC_FIELD1";
+        public static string f_Field2 = "BC_FIELD2";
+        public static string f_Field3 = "BC_FIELD3";
+        public static string f_Field4 = "BC_FIELD4";
+        public static string f_RowState = "BC_ROW_STATE";
+
+        /// <summary>
+        /// This count equals the thirty-eight BC_ keys from f_Id through f_RowState. Keep it in
+        /// step with the keys.
+        /// </summary>
+        public static int NUMBER_OF_PARAMETERS = 38;
+
+        /// <summary>
+        /// The three request names cover search, contract details, and reserve and active contract
+        /// details.
+        /// </summary>
+        public static string SERVLET_NAME_ZALVITRO_CONTRACTS_SEARCH = "ZALVITRO_CONTRACTS_SEARCH";
+        public static string SERVLET_NAME_GET_ZALVITRO_CONTRACT_DETAILS = "GET_ZALVITRO_CONTRACT_DETAILS";
+        public static string SERVLET_NAME_GET_ZALVITRO_RESERVE_ACTIVE_CONTRACT_DETAILS = "GET_ZALVITRO_RESERVE_ACTIVE_CONTRACT_DETAILS";
+    }
+}

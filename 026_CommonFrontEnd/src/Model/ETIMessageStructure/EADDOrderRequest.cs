@@ -1,0 +1,143 @@
+using CommonFrontEnd.ExceptionHandling;
+using CommonFrontEnd.Market;
+
+namespace CommonFrontEnd.Model.ETIMessageStructure
+{
+    /// <summary>
+    /// Request to place an auction order. Quantity, rate and ids are plain ints with no range
+    /// checks in this class, so zero or negative values are sent as they are.
+    /// </summary>
+    public class EADDOrderRequest : EAuctionOrderBaseRequest
+    {
+        private int    msgTag_l;
+        private int    scripCode_l;
+        private int    qty_l;
+        private int    rate_l;
+        /// <summary>
+        /// Held on the add request just as on the update request; nothing in this class says what
+        /// value a new order should carry.
+        /// </summary>
+        private int    offerId_l;
+        private string clientId_ca;
+        private string noticeNo_ca;
+        private string filler_ca;
+        private string delvType_ca;
+
+        public int MsgTag_l
+        {
+            get
+            {
+                return msgTag_l;
+            }
+
+            set
+            {
+                msgTag_l = value;
+            }
+        }
+
+        public int ScripCode_l
+        {
+            get
+            {
+                return scripCode_l;
+            }
+
+            set
+            {
+                scripCode_l = value;
+            }
+        }
+
+        public int Qty_l
+        {
+            get
+            {
+                return qty_l;
+            }
+
+            set
+            {
+                qty_l = value;
+            }
+        }
+
+        public int Rate_l
+        {
+            get
+            {
+                return rate_l;
+            }
+
+            set
+            {
+                rate_l = value;
+            }
+        }
+
+        public int OfferId_l
+        {
+            get
+            {
+                return offerId_l;
+            }
+
+            set
+            {
+                offerId_l = value;
+            }
+        }
+
+        public string ClientId_ca
+        {
+            get
+            {
+                return clientId_ca;
+            }
+
+            set
+            {
+                clientId_ca = value;
+            }
+        }
+
+        public string NoticeNo_ca
+        {
+            get
+            {
+                return noticeNo_ca;
+            }
+
+            set
+            {
+                noticeNo_ca = value;
+            }
+        }
+
+        public string Filler_ca
+        {
+            get
+            {
+                return filler_ca;
+            }
+
+            set
+            {
+                filler_ca = value;
+            }
+        }
+
+        public string DelvType_ca
+        {
+            get
+            {
+                return delvType_ca;
+            }
+
+            set
+            {
+                delvType_ca = value;
+            }
+        }
+    }
+}

@@ -1,0 +1,21 @@
+namespace CommonFrontEnd.Model.ETIMessageStructure
+{
+    /// <summary>
+    /// This is the auction order request base, holding only MessageTag.
+    /// </summary>
+    public abstract class EAuctionOrderBaseRequest
+    {
+        private uint _messageTag;
+        public uint MessageTag
+        {
+            get
+            {
+                return _messageTag;
+            }
+            set
+            {
+                _messageTag = value;
+            }
+        }
+    }
+}

@@ -1,0 +1,60 @@
+namespace CommonFrontEnd.Model.ETIMessageStructure
+{
+    /// <summary>
+    /// Reply to a position report, tying a reply code and text to the parent and split instruction
+    /// it concerns.
+    /// </summary>
+    public class EOtherTerminalPositionResponse : EInstitutionInstructionBaseReply
+    {
+        /// <summary>
+        /// The reply code is stored as received. This class gives no meaning to zero or to any
+        /// other value.
+        /// </summary>
+        private int iint_ReplyCode;
+        private int iint_ParentInstructionID;
+        private int iint_SplitInstructionID;
+        private string iint_Filler1;
+        private string iint_Filler2;
+        /// <summary>
+        /// The timestamp is kept as a string and is not parsed here.
+        /// </summary>
+        private string iint_InstructionTimeStamp;
+        private string iint_ReplyText;
+
+        public int ReplyCode
+        {
+            get { return iint_ReplyCode; }
+            set { iint_ReplyCode = value; }
+        }
+        public int ParentInstructionID
+        {
+            get { return iint_ParentInstructionID; }
+            set { iint_ParentInstructionID = value; }
+        }
+        public int SplitInstructionID
+        {
+            get { return iint_SplitInstructionID; }
+            set { iint_SplitInstructionID = value; }
+        }
+        public string Filler1
+        {
+            get { return iint_Filler1; }
+            set { iint_Filler1 = value; }
+        }
+        public string Filler2
+        {
+            get { return iint_Filler2; }
+            set { iint_Filler2 = value; }
+        }
+        public string InstructionTimeStamp
+        {
+            get { return iint_InstructionTimeStamp; }
+            set { iint_InstructionTimeStamp = value; }
+        }
+        public string ReplyText
+        {
+            get { return iint_ReplyText; }
+            set { iint_ReplyText = value; }
+        }
+    }
+}

@@ -1,0 +1,10 @@
+namespace CommonFrontEnd.Model.ETIMessageStructure
+{
+    /// <summary>
+    /// This class adds nothing to the normal order reply.
+    /// </summary>
+    public class ETradeEnhancementQueryReply : EOrderNomralReply
+    {
+
+    }
+}

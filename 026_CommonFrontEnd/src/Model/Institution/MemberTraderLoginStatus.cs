@@ -1,0 +1,34 @@
+using CommonFrontEnd.ViewModel;
+
+namespace CommonFrontEnd.Model.Institution
+{
+    /// <summary>
+    /// Login state of one member or trader entry, bound to a status view.
+    /// </summary>
+    public class MemberTraderLoginStatus : BaseViewModel
+    {
+        private string _MemberTrader;
+        /// <summary>
+        /// Raises a change notification so a bound view shows the new name.
+        /// </summary>
+        public string MemberTrader
+        {
+            get { return _MemberTrader; }
+            set
+            {
+                _MemberTrader = value;
+                NotifyPropertyChanged(x => x.MemberTrader);
+            }
+        }
+
+        private bool _LogOnStatus;
+        public bool LogOnStatus
+        {
+            get { return _LogOnStatus; }
+            set
+            {
+                _LogOnStatus = value;
+            }
+        }
+    }
+}

@@ -1,0 +1,70 @@
+using System;
+using CommonFrontEnd.Common;
+using CommonFrontEnd.Model;
+using CommonFrontEnd.Model.ETIMessageStructure;
+using CommonFrontEnd.SharedMemories;
+using CommonFrontEnd.ViewModel.Message;
+
+namespace CommonFrontEnd.Processor
+{
+    public class ChangePassword:IProcessor,IRequestProcessor
+    {
+        #region Constructor
+
+        /// <summary>
+        /// Sends the old and new passwords for the signed-in trader together with the caller's
+        /// message tag.
+        /// </summary>
+        public EBaseRequest Convert(BaseRequest oBaseRequest)
+        {
+            ChangePasswordRequest changePassword=oBaseRequest as ChangePasswordRequest;
+            EChangePwdRequest objEChangePwdRequest=new EChangePwdRequest();
+            try
+            {
+               
+                objEChangePwdRequest.NewPassword = changePassword.NewPassword;
+                objEChangePwdRequest.OldPassword = changePassword.Password;
+                objEChangePwdRequest.MessageTag = changePassword.MessageTag;
+            }
+            catch (Exception ex)
+            {
+                CommonFrontEnd.Common.ExceptionUtility.LogError(ex, -1, Dts.슱());
+            }
+            return objEChangePwdRequest;
+        }
+
+
+        /// <summary>
+        /// Passes code and text to the change-password screen; any error is logged and not raised
+        /// again.
+        /// </summary>
+        public void ProcessResponse(EBaseReply oEBaseReply)
+        {
+
+            try
+            {
+                EChangePwdReply changePasswordReply = oEBaseReply as EChangePwdReply;
+                ChangePasswordReply changePassword = new ChangePasswordReply();
+                changePassword.ReplyCode = changePasswordReply.ReplyCode;
+                changePassword.ReplyMsg = changePasswordReply.ReplyMsg;
+                if (MemoryManager.ChangePassordResAction != null)
+                {
+
+                    MemoryManager.ChangePassordResAction(changePassword);
+
+                }
+                // This comparison has no effect on state.
+                if (NewConfigMasterMemory.GETInstance.TraderId == NewConfigMasterMemory.GETInstance.RequestTraderId)
+                {
+                }
+            }
+            catch(Exception ex)
+            {
+                CommonFrontEnd.Common.ExceptionUtility.LogError(ex, -1, Dts.슱());
+            }
+        }
+
+
+        #endregion
+    }
+}

@@ -1,0 +1,89 @@
+namespace CommonFrontEnd.Processor
+{
+    using CommonFrontEnd.Common;
+    using CommonFrontEnd.Controller;
+    using CommonFrontEnd.Model.ETIMessageStructure;
+    using CommonFrontEnd.SharedMemories;
+    using CommonFrontEnd.ViewModel;
+    using CommonFrontEnd.ViewModel.Message;
+
+    /// <summary>
+    /// Handles a forced sign-off pushed for the institutional link.
+    /// </summary>
+    public class LogOffUMS : IProcessor
+    {
+        #region Constructor
+
+        public void ProcessResponse(EBaseReply oEBaseReply)
+        {
+            var configurationMasterMemory = NewConfigMasterMemory.GETInstance;
+            ELogOffUMS elogOffUMS = new ELogOffUMS();
+            elogOffUMS = oEBaseReply as ELogOffUMS;
+            // Only reply code -7 is acted on; every other code is ignored.
+            if (elogOffUMS.ReplyCode == -7)
+            {
+                NewConfigMasterMemory.GETInstance.IsInstLoginRequestSent = false;
+                // The socket is already down: institutional terminals, or any terminal without the
+                // Zalvitro flag set, close. Others still connected to equity retry the link.
+                if (!NewConfigMasterMemory.GETInstance.IsInstSocketConnected)
+                {
+                    if (NewConfigMasterMemory.GETInstance.IsInstTerminal == true || NewConfigMasterMemory.GETInstance.IsZalvitroTerminal != true)
+                    {
+                        MainWindowVM.OnCloseApplicationActivity();
+                    }
+                    else if (NewConfigMasterMemory.GETInstance.IsInstTerminal == false && NewConfigMasterMemory.GETInstance.IsEqConnected == true)
+                    {
+                        // Counts 0 to 2 re-check registration and add one; at exactly 3 one auto
+                        // request is started and the count goes to 4, so later calls do nothing
+                        // more.
+                        if (NewConfigMasterMemory.GETInstance.AutoInstRequestCount >= 0)
+                        {
+                            if (NewConfigMasterMemory.GETInstance.AutoInstRequestCount > 2)
+                            {
+                                if (NewConfigMasterMemory.GETInstance.AutoInstRequestCount == 3)
+                                {
+                                    NewConfigMasterMemory.GETInstance.AutoInstRequestCount = NewConfigMasterMemory.GETInstance.AutoInstRequestCount + 1;
+                                    CommonFunctions.IntiateAutoInstRequest();
+                                }
+
+                            }
+                            else
+                            {
+                                if (NewConfigMasterMemory.GETInstance.IsEqConnected == true)
+                                {
+                                    MainWindowVM.GetInstance.CheckBoltAdminRegistered();
+                                }
+                                NewConfigMasterMemory.GETInstance.AutoInstRequestCount = NewConfigMasterMemory.GETInstance.AutoInstRequestCount + 1;
+                            }
+                        }
+                    }
+                }
+                else
+                {
+                    // Socket still up: the user is told, the event is logged to both logs, and the
+                    // server flag is cleared only for a non-institutional terminal that still has
+                    // an equity or BOW session.
+                    string message = Dts.슨슯();
+                    bool IsLoggedIn = CustomMessageBoxVM.GetInstance.INSTShowDialog(message, Dts.쌢쌑(), Dts.싁싌());
+                    NewLogWriter.WriteLog(message, Dts.싁싷(), Dts.슨쌉());
+                    string sLog = message;                 
+                    CommonFunctions.WriteIntoInstitueErrorLogFile(Dts.싿싌(), Dts.슱(), Dts.슱(), Dts.슱(), Dts.슱(), Dts.슱(), sLog, 0, 0);
+                    if (!NewConfigMasterMemory.GETInstance.IsInstTerminal && (NewConfigMasterMemory.GETInstance.IsEqConnected || NewConfigMasterMemory.GETInstance.IsBOWLoggedIN))
+                        NewConfigMasterMemory.GETInstance.IsInstServerConnected = false;
+                    // The terminal is marked logged out only after the user accepts the dialog.
+                    if (IsLoggedIn)
+                    {
+                        if (NewConfigMasterMemory.GETInstance.IsInstTerminal == true || NewConfigMasterMemory.GETInstance.IsZalvitroTerminal != true)
+                        {
+                            MainWindowVM.OnCloseApplicationActivity();
+                        }
+                        NewConfigMasterMemory.GETInstance.IsINSTLoggedIN = false;
+                    }
+                }
+
+            }
+        }
+        #endregion
+    }
+
+}

@@ -1,0 +1,6 @@
+using Packets;
+using System.Collections.Concurrent;
+
+namespace 슥
+{
+}

@@ -1,0 +1,5 @@
+using Packets;
+
+namespace 슥
+{
+}

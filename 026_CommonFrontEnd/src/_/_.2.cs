@@ -1,0 +1,1056 @@
+      using CommonFrontEnd.ViewModel;
+using System;
+using System.Collections.Generic;
+using System.Collections.ObjectModel;
+using System.ComponentModel;
+using System.Linq;
+using System.Runtime.CompilerServices;
+using System.Windows;
+using System.Windows.Controls;
+using System.Windows.Input;
+using CommonFrontEnd.Common;
+using CommonFrontEnd.Common.Enumerations.Order;
+using CommonFrontEnd.Controllers;
+using CommonFrontEnd.Model;
+using CommonFrontEnd.NetworkCommunication.Global;
+using CommonFrontEnd.ScripInformation.Global;
+using CommonFrontEnd.View.Order;
+
+namespace 슥
+{
+    internal partial class 쌊 : BaseViewModel
+    {
+        /// <summary>
+        /// Each command is created on first access and the same instance is returned afterwards, so
+        /// bindings always see one stable object.
+        /// </summary>
+        private CommonFrontEnd.Common.RelayCommand 싢쌊;
+        public CommonFrontEnd.Common.RelayCommand RateKeyCommand
+        {
+            get
+            {
+                return 싢쌊 ?? (싢쌊 = new CommonFrontEnd.Common.RelayCommand(쌄));
+            }
+        }
+
+        private CommonFrontEnd.Common.RelayCommand 싢쌌;
+        public CommonFrontEnd.Common.RelayCommand QtyKeyCommand
+        {
+            get
+            {
+                return 싢쌌 ?? (싢쌌 = new CommonFrontEnd.Common.RelayCommand(싴));
+            }
+        }
+
+        private CommonFrontEnd.Common.RelayCommand 싢쌍;
+
+        public CommonFrontEnd.Common.RelayCommand BuyKeyCommand
+        {
+            get
+            {
+                return 싢쌍 ?? (싢쌍 = new CommonFrontEnd.Common.RelayCommand(싦));
+            }
+        }
+
+        private CommonFrontEnd.Common.RelayCommand 싢싼;
+
+        public CommonFrontEnd.Common.RelayCommand SellKeyCommand
+        {
+            get
+            {
+                return 싢싼 ?? (싢싼 = new CommonFrontEnd.Common.RelayCommand(싃));
+            }
+        }
+
+        private CommonFrontEnd.Common.RelayCommand 싢스;
+
+        public CommonFrontEnd.Common.RelayCommand Info
+        {
+            get
+            {
+                return 싢스 ?? (싢스 = new CommonFrontEnd.Common.RelayCommand(싯));
+            }
+        }
+
+        private CommonFrontEnd.Common.RelayCommand 싢슸;
+
+        public CommonFrontEnd.Common.RelayCommand BuyWindow
+        {
+            get
+            {
+                return 싢슸 ?? (싢슸 = new CommonFrontEnd.Common.RelayCommand(싗));
+            }
+        }
+
+        /// <summary>
+        /// This field is static, so its value is shared by every instance of this view model.
+        /// </summary>
+        public static decimal 쌖쌢;
+        private string 쌖싧;
+        private string 쌖슻;
+        private string 쌖싉;
+        private int 쌖싡;
+        private long 쌖쌜;
+        internal string 쌖싯;
+        private System.ComponentModel.BindingList<string> 쌖슺;
+        private System.Collections.Generic.List<string> 쌖쌁;
+        private System.Collections.Generic.List<long> 쌖싊;
+        private System.Collections.Generic.List<string> 쌖심;
+        private System.Collections.Generic.List<string> 쌖싽;
+        private System.Collections.Generic.List<string> 쌖슮;
+        private string 쌖쌕;
+        /// <summary>
+        /// Static, so it is shared across all instances rather than held per window.
+        /// </summary>
+        public static long 쌖슨;
+        private string 쌖쌃;
+        private long 쌖쌆;
+        private string 쌖싏;
+        private string 쌖싙;
+        private string 쌖쌞;
+        private string 쌖싆;
+
+        private string 쌖싪;
+        private string 쌖쌗;
+        private bool 쌖싇;
+        private bool 쌖슳;
+        private bool 쌖싕;
+        private bool 쌖싅;
+
+        private System.Collections.Generic.List<string> 쌖싱;
+        private ObservableCollection<string> 쌖싳;
+
+        private string 쌖슬;
+        private System.Collections.Generic.List<string> 쌖슦;
+        private System.Collections.Generic.List<string> 쌖싺;
+
+        bool 쌖싋;
+        private string 쌖싨;
+        private string 쌖싻;
+
+        private string 쌖쌡;
+        private string 쌖싶;
+        private string 쌖슫;
+        private string 쌖슯;
+        private string 쌖쌉;
+        private string 쌖싍;
+        private string 쌖싸;
+        private string 쌖쌝;
+        private string 쌖쌇;
+        private string 쌖슿;
+        private string 쌖쌎;
+        private string 쌖싷;
+        private string 쌖승;
+        private string 쌖쌂;
+        private string 쌖싞;
+        private string 쌖싵;
+        private string 쌖싲;
+        private string 쌖싄;
+        private string 쌖쌏;
+        private string 쌖싥;
+        private string 쌖쌐;
+        private string 쌖슾;
+        private string 쌖쌣;
+        private string 쌖싔;
+        private string 쌖슼;
+        private string 쌖슷;
+        private string 쌖쌊;
+        private int 쌖쌌;
+        private string 쌖쌍;
+        private string 쌖싼;
+        private string 쌖스;
+        private string 쌖슸;
+        private string 쌖쌟;
+        private int 쌖싌;
+        private int 쌖싫;
+        private string 쌖십;
+        private string 쌖싹;
+        private string 쌖쌑;
+        private string 쌖슰;
+        private string 쌖싑;
+        private string 쌖싓;
+        private string 쌖싒;
+        private string 쌖싢;
+        private long 쌖쌖;
+        private string 쌖쌓;
+        private string 쌖습;
+        private string 쌖싾;
+        private int 쌖슲;
+        private string 쌖쌙;
+
+        private bool 쌖싚;
+        private bool 쌖쌠;
+        private bool 쌖싖;
+        private bool 쌖쌅;
+        private bool 쌖싀;
+        private bool 쌖싛;
+        private bool 쌖쌀;
+        private bool 쌖슽;
+        private string 쌖쌘;
+        private string 쌖슩;
+        private string 쌖쌔;
+        private string 쌖슧;
+
+        private System.Collections.Generic.List<string> 쌖싐;
+        private System.Collections.Generic.List<string> 쌖쌈;
+        private ObservableCollection<string> 쌓슥;
+        private ObservableCollection<string> 쌓싟;
+        private ObservableCollection<string> 쌓신;
+        private ObservableCollection<string> 쌓쌋;
+
+        private string 쌓싧;
+        private string 쌓슻;
+        private string 쌓싉;
+        private string 쌓싡;
+        private int 쌓싁;
+        private string 쌓싎;
+        private string 쌓싰;
+        private bool 쌓슶;
+        private ObservableCollection<long> 쌓슴;
+        private long 쌓쌜;
+        private string 쌓싿;
+        private System.Collections.Generic.List<long> 쌓쌚;
+        private string 쌓슭;
+
+        /// <summary>
+        /// A static reference to an instance of this class, visible to all code in the assembly
+        /// that uses this type.
+        /// </summary>
+        public static 쌊 쌓슱;
+
+        private string 쌓시;
+        private string 쌓슪;
+        private string 쌓쌄;
+        private string 쌓싴;
+        private string 쌓싦;
+        private string 쌓싃;
+        private string 쌓싯;
+        private string 쌓싗;
+        private string 쌓싮;
+        private string 쌓싂;
+        private string 쌓쌒;
+
+        private string 쌓식;
+        private string 쌓싣;
+        private string 쌓싈;
+        private string 쌓실;
+        private string 쌓싩;
+        private string 쌓싘;
+
+        private string 쌓슺;
+        private string 쌓쌁;
+        private string 쌓싊;
+        private string 쌓심;
+        private string 쌓싽;
+        private string 쌓슮;
+        private string 쌓쌕;
+        private string 쌓슨;
+
+        private string 쌓쌃;
+        private bool 쌓쌆;
+        private string 쌓싏;
+        private bool 쌓싙;
+        private bool 쌓쌞;
+        private bool 쌓싆;
+        private bool 쌓싪;
+        private bool 쌓쌗;
+        private bool 쌓싇;
+        private bool 쌓슳;
+        private bool 쌓싕;
+        private long 쌓슬;
+
+        private string 쌓싱;
+        private string 쌓싳;
+        private string 쌓슦;
+        private string 쌓싺;
+        private string 쌓싋;
+
+        /// <summary>
+        /// A static callback that takes ScripDetails. It is shared by all instances, and it is null
+        /// until something assigns it.
+        /// </summary>
+        public static Action<CommonFrontEnd.Model.ScripDetails> 쌓싨;
+
+        private int 쌓싻;
+        private int 쌓쌡;
+        private int 쌓싶;
+        private int 쌓슫;
+        private int 쌓슯;
+        private int 쌓쌉;
+        private int 쌓싍;
+        private int 쌓싸;
+        private int 쌓쌝;
+        private int 쌓쌇;
+        private int 쌓슿;
+        private int 쌓쌎;
+        private int 쌓싷;
+        private int 쌓승;
+        private int 쌓쌂;
+        private int 쌓싞;
+        private int 쌓싵;
+        private int 쌓싲;
+        private int 쌓싄;
+        private int 쌓쌏;
+        private int 쌓싥;
+        private int 쌓쌐;
+        private int 쌓슾;
+        private int 쌓쌣;
+        private int 쌓싔;
+        private int 쌓슼;
+        private int 쌓슷;
+        private int 쌓쌊;
+        private int 쌓쌌;
+        private int 쌓쌍;
+        private int 쌓싼;
+        private int 쌓스;
+        private int 쌓슸;
+        private int 쌓쌟;
+        private int 쌓싌;
+        private int 쌓싫;
+        private int 쌓십;
+        private int 쌓싹;
+        private int 쌓쌑;
+        private int 쌓슰;
+        private int 쌓싑;
+
+        public CommonFrontEnd.Common.RelayCommand LimitSubmitButton
+        {
+            get
+            {
+                return 싢쌟 ?? (싢쌟 = new CommonFrontEnd.Common.RelayCommand(싮));
+            }
+        }
+
+        private CommonFrontEnd.Common.RelayCommand 싢쌟;
+
+        private CommonFrontEnd.Common.RelayCommand 싢싌;
+
+        private CommonFrontEnd.Common.RelayCommand 싢싫;
+        public CommonFrontEnd.Common.RelayCommand SLOCOCheck
+        {
+            get
+            {
+                return 싢싌 ?? (싢싌 = new CommonFrontEnd.Common.RelayCommand(쌛));
+            }
+        }
+
+        public CommonFrontEnd.Common.RelayCommand OCOLimitSubmitButton
+        {
+            get
+            {
+                return 싢싫 ?? (싢싫 = new CommonFrontEnd.Common.RelayCommand(싂));
+            }
+        }
+
+        private CommonFrontEnd.Common.RelayCommand 싢십;
+        public CommonFrontEnd.Common.RelayCommand SLLimitSubmitButton
+        {
+            get
+            {
+                return 싢십 ?? (싢십 = new CommonFrontEnd.Common.RelayCommand(쌒));
+            }
+        }
+
+        private CommonFrontEnd.Common.RelayCommand 싢싹;
+        public CommonFrontEnd.Common.RelayCommand SLMarketSubmitButton
+        {
+            get
+            {
+                return 싢싹 ?? (싢싹 = new CommonFrontEnd.Common.RelayCommand(식));
+            }
+        }
+
+        private CommonFrontEnd.Common.RelayCommand 싢쌑;
+
+        public CommonFrontEnd.Common.RelayCommand RefreshBtnClick
+        {
+            get
+            {
+                return 싢쌑 ?? (싢쌑 = new CommonFrontEnd.Common.RelayCommand(싣));
+            }
+        }
+
+        private CommonFrontEnd.Common.RelayCommand 싢슰;
+
+        public CommonFrontEnd.Common.RelayCommand MarketSubmitButton
+        {
+            get
+            {
+                return 싢슰 ?? (싢슰 = new CommonFrontEnd.Common.RelayCommand(싈));
+            }
+        }
+
+        private CommonFrontEnd.Common.RelayCommand 싢싑;
+
+        public CommonFrontEnd.Common.RelayCommand BlockDealSubmitButton
+        {
+            get
+            {
+                return 싢싑 ?? (싢싑 = new CommonFrontEnd.Common.RelayCommand(실));
+            }
+        }
+
+        private CommonFrontEnd.Common.RelayCommand 싢싓;
+
+        public CommonFrontEnd.Common.RelayCommand SwiftOrderEntry
+        {
+            get
+            {
+                return 싢싓 ?? (싢싓 = new CommonFrontEnd.Common.RelayCommand(싩));
+            }
+        }
+
+        private CommonFrontEnd.Common.RelayCommand 싢싒;
+
+        public CommonFrontEnd.Common.RelayCommand BlockDealInfo
+        {
+            get
+            {
+                return 싢싒 ?? (싢싒 = new CommonFrontEnd.Common.RelayCommand(싘));
+            }
+        }
+
+        private CommonFrontEnd.Common.RelayCommand 싢싢;
+
+        public CommonFrontEnd.Common.RelayCommand ScripSegmentSelectionChanged
+        {
+            get
+            {
+                return 싢싢 ?? (싢싢 = new CommonFrontEnd.Common.RelayCommand(슺));
+            }
+        }
+
+        private CommonFrontEnd.Common.RelayCommand 싢쌖;
+        public CommonFrontEnd.Common.RelayCommand ScripCodeSelectionChanged
+        {
+            get
+            {
+                return 싢쌖 ?? (싢쌖 = new CommonFrontEnd.Common.RelayCommand(쌁));
+            }
+        }
+
+        CommonFrontEnd.Common.RelayCommand 싢쌓;
+        public CommonFrontEnd.Common.RelayCommand CloseWindowsOnEscape
+        {
+            get
+            {
+                // Escape handling is delegated to the shared CommonFunctions handler rather than
+                // to a method of this view model.
+                return 싢쌓 ?? (싢쌓 = new CommonFrontEnd.Common.RelayCommand(CommonFrontEnd.Common.CommonFunctions.CloseWindowsOnEscape));
+            }
+        }
+
+        private CommonFrontEnd.Common.RelayCommand 싢습;
+
+        public CommonFrontEnd.Common.RelayCommand ShortClientIDTextChanged
+        {
+            get
+            {
+                return 싢습 ?? (싢습 = new CommonFrontEnd.Common.RelayCommand(싊));
+            }
+        }
+
+        private CommonFrontEnd.Common.RelayCommand 쌓싓;
+        private bool 쌓싒;
+        private System.ComponentModel.BindingList<string> 쌓싢;
+        private string 쌓쌖;
+        private int 쌓쌓;
+        private int 쌓습;
+
+        CommonFrontEnd.Common.RelayCommand 싢싾;
+
+        public CommonFrontEnd.Common.RelayCommand ShortClientIDSelectionChange
+        {
+            get
+            {
+                return 싢싾 ?? (싢싾 = new CommonFrontEnd.Common.RelayCommand(심));
+            }
+        }
+
+        private CommonFrontEnd.Common.RelayCommand 싢슲;
+        public CommonFrontEnd.Common.RelayCommand BOWShortClientIDSelectionChange
+        {
+            get
+            {
+                return 싢슲 ?? (싢슲 = new CommonFrontEnd.Common.RelayCommand(싽));
+            }
+        }
+
+        CommonFrontEnd.Common.RelayCommand 싢쌙;
+        public CommonFrontEnd.Common.RelayCommand ShortClientIDEquityCheckCMD
+        {
+            get
+            {
+                return 싢쌙 ?? (싢쌙 = new CommonFrontEnd.Common.RelayCommand(슮));
+            }
+        }
+
+        private CommonFrontEnd.Common.RelayCommand 싢싚;
+        public CommonFrontEnd.Common.RelayCommand ShortClientIDDebtCheckCMD
+        {
+            get
+            {
+                return 싢싚 ?? (싢싚 = new CommonFrontEnd.Common.RelayCommand(쌕));
+            }
+        }
+
+        private CommonFrontEnd.Common.RelayCommand 싢쌠;
+        public CommonFrontEnd.Common.RelayCommand ShortClientIDDERCheckCMD
+        {
+            get
+            {
+                return 싢쌠 ?? (싢쌠 = new CommonFrontEnd.Common.RelayCommand(슨));
+            }
+        }
+
+        private CommonFrontEnd.Common.RelayCommand 싢싖;
+        public CommonFrontEnd.Common.RelayCommand ShortClientIDCURCheckCMD
+        {
+            get
+            {
+                return 싢싖 ?? (싢싖 = new CommonFrontEnd.Common.RelayCommand(쌃));
+            }
+        }
+
+        private CommonFrontEnd.Common.RelayCommand 싢쌅;
+        public CommonFrontEnd.Common.RelayCommand ShortClientIDCOMCheckCMD
+        {
+            get
+            {
+                return 싢쌅 ?? (싢쌅 = new CommonFrontEnd.Common.RelayCommand(쌆));
+            }
+        }
+
+        private CommonFrontEnd.Common.RelayCommand 싢싀;
+        public CommonFrontEnd.Common.RelayCommand ShortClientIDEGRCheckCMD
+        {
+            get
+            {
+                return 싢싀 ?? (싢싀 = new CommonFrontEnd.Common.RelayCommand(싏));
+            }
+        }
+
+        private CommonFrontEnd.Common.RelayCommand 싢싛;
+        public CommonFrontEnd.Common.RelayCommand ShortClientIDNseCheckCMD
+        {
+            get
+            {
+                return 싢싛 ?? (싢싛 = new CommonFrontEnd.Common.RelayCommand(싙));
+            }
+        }
+
+        /// <summary>
+        /// variable showing 5L line
+        /// </summary>
+        public bool isFiveLacSelected
+        {
+            get { return 쌖싗; }
+            set
+            {
+                쌖싗 = value;
+                NotifyPropertyChanged("isFiveLacSelected");
+                // The global default is written only when it differs, so the shared setting
+                // changes once per real toggle.
+                if (CommonFrontEnd.Global.UtilityOrderDetails.GETInstance.Default5LChecked != isFiveLacSelected)
+                    CommonFrontEnd.Global.UtilityOrderDetails.GETInstance.Default5LChecked = isFiveLacSelected;
+            }
+        }
+
+        private CommonFrontEnd.Common.RelayCommand<TextCompositionEventArgs> 싢쌀;
+        public CommonFrontEnd.Common.RelayCommand<TextCompositionEventArgs> EqFiveLachCalculator
+        {
+            get
+            {
+                // The text composition handler passes the typed text to the quantity check so the
+                // message updates as the user types.
+                return 싢쌀 ?? (싢쌀 = new CommonFrontEnd.Common.RelayCommand<TextCompositionEventArgs>(슥));
+            }
+        }
+
+        private CommonFrontEnd.Common.RelayCommand 싢슽;
+        public CommonFrontEnd.Common.RelayCommand BlockScripGroupsClick
+        {
+            get
+            {
+                return 싢슽 ?? (싢슽 = new CommonFrontEnd.Common.RelayCommand(쌞));
+            }
+        }
+
+        /// <summary>
+        /// Checks the typed quantity against the selected scrip and shows the result in ErrorMsg.
+        /// The code passed to validation depends on the segment. Equity, Debt, EGR and NEquity use
+        /// ScripSelectedCode. Derivative, Currency and Commodity use ScripCodeSelected. For any
+        /// other or null segment the code stays 0 and "0" is validated.
+        /// </summary>
+        private void 슥(string a)
+        {
+            long c = 0;
+            // TrimStart and TrimEnd with an empty char array strip whitespace, so " Equity " still
+            // matches. A null segment stays null and matches no branch.
+            string seg = ScripSelectedSegment?.TrimStart(new Char[] { }).TrimEnd(new Char[] { });
+            // A null argument stays null here and is passed on to validation as null.
+            string qty = a?.TrimStart(new Char[] { }).TrimEnd(new Char[] { });
+
+            // Segment names are compared as enum ToString text, so the comparison is
+            // case-sensitive here.
+            if (seg == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Equity.ToString() || seg == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Debt.ToString() || seg == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.EGR.ToString() || seg == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.NEquity.ToString())
+            {
+                c = ScripSelectedCode;
+            }
+            else if ((seg == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Derivative.ToString()) || seg == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Currency.ToString() || seg == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Commodity.ToString())
+            {
+                c = ScripCodeSelected;
+            }
+
+            // Reset before validating so a message from an earlier keystroke is never reported
+            // again when the new quantity passes.
+            쌖싣 = string.Empty;
+            CommonFrontEnd.Common.Validations.ValidateQuantity1(Convert.ToString(c), qty, ref 쌖싣, ref 쌖싈);
+
+            // ErrorMsg is written on every call, either with the new message or cleared, so the
+            // screen always reflects the last entry only.
+            if (쌖싣 != string.Empty)
+            {
+                ErrorMsg = 쌖싣;
+            }
+            else
+            {
+                ErrorMsg = string.Empty;
+            }
+        }
+
+        CommonFrontEnd.Common.RelayCommand 싢쌘;
+        public CommonFrontEnd.Common.RelayCommand LoadTabIndex
+        {
+            get
+            {
+                return 싢쌘 ?? (싢쌘 = new CommonFrontEnd.Common.RelayCommand(싆));
+            }
+        }
+
+        private CommonFrontEnd.Common.RelayCommand 싢슩;
+
+        public CommonFrontEnd.Common.RelayCommand searchButtonClick
+        {
+            get
+            {
+                return 싢슩 ?? (싢슩 = new CommonFrontEnd.Common.RelayCommand(싪));
+            }
+        }
+
+        private CommonFrontEnd.Common.RelayCommand 싢쌔;
+        public CommonFrontEnd.Common.RelayCommand btnDervChainClick
+        {
+            get
+            {
+                return 싢쌔 ?? (싢쌔 = new CommonFrontEnd.Common.RelayCommand(쌗));
+            }
+        }
+
+        private CommonFrontEnd.Common.RelayCommand 싢슧;
+
+        public CommonFrontEnd.Common.RelayCommand btnOrderSlicingClick
+        {
+            get
+            {
+                return 싢슧 ?? (싢슧 = new CommonFrontEnd.Common.RelayCommand(싇));
+            }
+        }
+
+        private CommonFrontEnd.Common.RelayCommand 싢싐;
+
+        public CommonFrontEnd.Common.RelayCommand btnBondCalcClick
+        {
+            get
+            {
+                return 싢싐 ?? (싢싐 = new CommonFrontEnd.Common.RelayCommand(슳));
+            }
+        }
+
+        private CommonFrontEnd.Common.RelayCommand 싢쌈;
+
+        public CommonFrontEnd.Common.RelayCommand OrderSlicingCommand
+        {
+            get
+            {
+                return 싢쌈 ?? (싢쌈 = new CommonFrontEnd.Common.RelayCommand(싕));
+            }
+        }
+
+        CommonFrontEnd.Common.RelayCommand 쌖슥;
+        CommonFrontEnd.Common.RelayCommand 쌖싟;
+        public CommonFrontEnd.Common.RelayCommand ApplyDefaultWindowSizeCommand
+        {
+            get
+            {
+                // Binds to the parameterless-object overload of 슥, which only resizes the normal
+                // order window.
+                return 쌖슥 ?? (쌖슥 = new CommonFrontEnd.Common.RelayCommand(슥));
+            }
+        }
+        public CommonFrontEnd.Common.RelayCommand FastOrderEntryWindowCmd
+        {
+            get
+            {
+                // Switches the terminal to the fast order entry window through 싅.
+                return 쌖싟 ?? (쌖싟 = new CommonFrontEnd.Common.RelayCommand(싅));
+            }
+        }
+        /// <summary>
+        /// Makes the fast window both the default and the current order entry window, then reopens
+        /// it on the side held in the shared flag. B opens Buy and S opens Sell. Any other flag
+        /// value reopens nothing, but 슶 is still called afterwards.
+        /// </summary>
+        public void 슥()
+        {
+            // DefaultOrderEntry must be set before CurrentOrderEntry, because the next line copies
+            // it.
+            CommonFrontEnd.Global.UtilityOrderDetails.GETInstance.DefaultOrderEntry = CommonFrontEnd.Common.Enumerations.OrderEntryWindow.Fast.ToString();
+            CommonFrontEnd.Global.UtilityOrderDetails.GETInstance.CurrentOrderEntry = CommonFrontEnd.Global.UtilityOrderDetails.GETInstance.DefaultOrderEntry;
+            if (싔.GetInstance.쌑싘 == CommonFrontEnd.Common.Enumerations.Order.BuySellFlag.B.ToString())
+                CommonFrontEnd.ViewModel.MainWindowVM.GetInstance.OrderEntryBuyWindow_Click(CommonFrontEnd.Common.Enumerations.Order.BuySellTxt.Buy.ToString());
+            else if (싔.GetInstance.쌑싘 == CommonFrontEnd.Common.Enumerations.Order.BuySellFlag.S.ToString())
+                CommonFrontEnd.ViewModel.MainWindowVM.OrderEntrySellWindow_Click(CommonFrontEnd.Common.Enumerations.Order.BuySellTxt.Sell.ToString());
+
+            슶((object)null);
+        }
+        /// <summary>
+        /// Restores the normal order entry window to its fixed default size of 300.816 by 810. It
+        /// does nothing if no such window is open.
+        /// </summary>
+        private void 슥(object a)
+        {
+            CommonFrontEnd.View.Order.NormalOrderEntry normalOrderWindow = Application.Current.Windows.OfType<CommonFrontEnd.View.Order.NormalOrderEntry>().FirstOrDefault();
+            if (normalOrderWindow != null)
+            {
+                normalOrderWindow.Height = 300.816;
+                normalOrderWindow.Width = 810;
+            }
+        }
+        /// <summary>
+        /// Opens the order slicing window, or brings it forward if it is already open, and hands it
+        /// the scrip, segment and side chosen here.
+        /// </summary>
+        private void 싟(object a)
+        {
+            CommonFrontEnd.View.Order.OrderSlicingView orderSlicingWindow;
+
+            bool IsBusyLoading;
+            // BOW orders and NEquity scrips need a validated BOW login. Without one only the error
+            // is shown and no window is opened or changed.
+            if (!싱.GETInstance.IsBOWLoggedIN && (chkBOWOrder || ScripSelectedSegment.ToUpper() == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.NEquity.ToString().ToUpper()))
+            {
+                ErrorMsg = CommonFrontEnd.Common.LogMessages.BOW_OTP_NOT_VALIDTED_CONTENT;
+            }
+            else
+            {
+                // The normal entry window is removed from the window dictionary and then added
+                // again. This keeps a single, current entry for it instead of a duplicate.
+                쌖쌄 = Application.Current.Windows.OfType<CommonFrontEnd.View.Order.NormalOrderEntry>().FirstOrDefault();
+                if (쌖쌄 != null)
+                {
+                    CommonFrontEnd.Common.CommonFunctions.RemoveFromWindowsDict(쌖쌄?.Name);
+                    CommonFrontEnd.Common.CommonFunctions.AddInWindowsDict(쌖쌄);
+                }
+
+                // Only one slicing window is used. An existing one is reused and re-owned by the
+                // main window rather than a second being created.
+                orderSlicingWindow = Application.Current.Windows.OfType<CommonFrontEnd.View.Order.OrderSlicingView>().FirstOrDefault();
+                if (orderSlicingWindow != null)
+                {
+                    // Setting the owner keeps the slicing window above the main window and lets it
+                    // close together with the main window.
+                    orderSlicingWindow.Owner = Application.Current.MainWindow;
+                    orderSlicingWindow.Show();
+                    orderSlicingWindow.Focus();
+                }
+                else
+                {
+                    orderSlicingWindow = new CommonFrontEnd.View.Order.OrderSlicingView();
+                    orderSlicingWindow.Owner = Application.Current.MainWindow;
+                    orderSlicingWindow.Activate();
+                    orderSlicingWindow.Show();
+                    
+                }
+                // Same remove-then-add pattern as above, so the dictionary holds exactly one entry
+                // for the slicing window.
+                CommonFrontEnd.Common.CommonFunctions.RemoveFromWindowsDict(orderSlicingWindow?.Name);
+                CommonFrontEnd.Common.CommonFunctions.AddInWindowsDict(orderSlicingWindow);
+
+                // The busy flag of the slicing view model decides below whether the scrip details
+                // are pushed into it.
+                IsBusyLoading = ((CommonFrontEnd.ViewModel.Order.OrderSlicingViewModel)orderSlicingWindow.슶쌡.DataContext).IsBusyLoading;
+
+                // Scrip details are only handed over when a symbol is selected and the busy flag
+                // is set. Otherwise the window is shown with its own state untouched.
+                if (!string.IsNullOrWhiteSpace(ScripSymSelected) & IsBusyLoading)
+                {
+                    var symbol = ((CommonFrontEnd.ViewModel.Order.OrderSlicingViewModel)orderSlicingWindow.슶쌎.DataContext).ScripCodeId;
+
+                    // The scrip counts as unchanged when the window's current code equals either
+                    // the selected symbol or the selected numeric code as text. Any other
+                    // non-empty code marks it as changed. An empty code leaves the flag as it was.
+                    if (!string.IsNullOrWhiteSpace(symbol) && symbol.Equals(ScripSymSelected))
+                    {
+                        ((CommonFrontEnd.ViewModel.Order.OrderSlicingViewModel)orderSlicingWindow.DataContext).IsScripCodeChanged = false;
+                    }
+                    else if (!string.IsNullOrWhiteSpace(symbol) && symbol.Equals(ScripSelectedCode.ToString()))
+                    {
+                        ((CommonFrontEnd.ViewModel.Order.OrderSlicingViewModel)orderSlicingWindow.DataContext).IsScripCodeChanged = false;
+                    }
+                    else if (!string.IsNullOrWhiteSpace(symbol) && (!symbol.Equals(ScripSymSelected) || !symbol.Equals(ScripSelectedCode)))
+                        ((CommonFrontEnd.ViewModel.Order.OrderSlicingViewModel)orderSlicingWindow.DataContext).IsScripCodeChanged = true;
+
+                    // Maps the segment here to the slicing segment. Equity with BOW allowed and
+                    // ticked maps to BOWBSE. Equity without BOW ticked maps to ZALVITRO. NEquity with
+                    // BOW allowed maps to BOWNSE. Otherwise the segment in the window is left as
+                    // it was.
+                    if (싱.GETInstance.IsBowAllowed && chkBOWOrder == true
+                            && ScripSelectedSegment.ToUpper() == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Equity.ToString().ToUpper())
+                    {
+                        ((CommonFrontEnd.ViewModel.Order.OrderSlicingViewModel)orderSlicingWindow.슶쌎.DataContext).SelectedSegment = CommonFrontEnd.Common.Enumerations.SegmentId.BOWBSE.ToString();
+                    }
+                    else if (chkBOWOrder == false && ScripSelectedSegment.ToUpper() == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Equity.ToString().ToUpper())
+                    {
+                        ((CommonFrontEnd.ViewModel.Order.OrderSlicingViewModel)orderSlicingWindow.슶쌎.DataContext).SelectedSegment = CommonFrontEnd.Common.Enumerations.SegmentId.ZALVITRO.ToString();
+                    }
+                    else if (싱.GETInstance.IsBowAllowed == true
+                              && ScripSelectedSegment.ToUpper() == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.NEquity.ToString().ToUpper())
+                    {
+                        ((CommonFrontEnd.ViewModel.Order.OrderSlicingViewModel)orderSlicingWindow.슶쌎.DataContext).SelectedSegment = CommonFrontEnd.Common.Enumerations.SegmentId.BOWNSE.ToString();
+                    }
+                    ((CommonFrontEnd.ViewModel.Order.OrderSlicingViewModel)orderSlicingWindow.슶쌎.DataContext).isNOEScreen = true;
+                    ((CommonFrontEnd.ViewModel.Order.OrderSlicingViewModel)orderSlicingWindow.슶쌎.DataContext).IsInstituteInstruction = false;
+                    ((CommonFrontEnd.ViewModel.Order.OrderSlicingViewModel)orderSlicingWindow.슶쌎.DataContext).IsInitialLoad = false;
+                    ((CommonFrontEnd.ViewModel.Order.OrderSlicingViewModel)orderSlicingWindow.슶쌎.DataContext).ActualScripCodeId = string.Empty;
+                    ((CommonFrontEnd.ViewModel.Order.OrderSlicingViewModel)orderSlicingWindow.슶쌎.DataContext).ScripCodeId = ScripSymSelected;
+                    // The side follows the sell check box. Anything other than sell is sent as
+                    // buy.
+                    if (SellChecked)
+                    {
+                        ((CommonFrontEnd.ViewModel.Order.OrderSlicingViewModel)orderSlicingWindow.슶쌎.DataContext).SelectedBuySellFlag = CommonFrontEnd.Common.Enumerations.Order.BuySellFlag.S;
+                    }
+                    else
+                    {
+                        ((CommonFrontEnd.ViewModel.Order.OrderSlicingViewModel)orderSlicingWindow.슶쌎.DataContext).SelectedBuySellFlag = CommonFrontEnd.Common.Enumerations.Order.BuySellFlag.B;
+                    }
+                }
+
+            }
+        }
+
+        /// <summary>
+        /// The maximum drop-down height, held as an integer for binding.
+        /// </summary>
+        public int MaxDropDownHeightType
+        {
+            get
+            {
+                return 쌖쌋;
+            }
+            set
+            {
+                쌖쌋 = value;
+                NotifyPropertyChanged("NotifyPopulateBondHeight");
+            }
+        }
+
+        /// <summary>
+        /// variable showing assets value
+        /// </summary>
+        public string lblAsstValue
+        {
+            get { return 쌖싧; }
+            set
+            {
+                쌖싧 = value;
+                NotifyPropertyChanged("Lblastvalue");
+            }
+        }
+        /// <summary>
+        /// variable providing revealed quantity in lot
+        /// </summary>
+        public string RevealedQtyLot
+        {
+            get { return 쌖슻; }
+            set
+            {
+                쌖슻 = value;
+                NotifyPropertyChanged("RevealedQtyLot");
+            }
+        }
+        /// <summary>
+        /// variable providing total qty in lot
+        /// </summary>
+        public string TotalQtyLot
+        {
+            get { return 쌖싉; }
+            set
+            {
+                쌖싉 = value;
+                NotifyPropertyChanged("TotalQtyLot");
+            }
+        }
+        /// <summary>
+        /// variable that populate window width
+        /// </summary>
+        public int Width
+        {
+            get { return 쌖싡; }
+            set
+            {
+                쌖싡 = value;
+                NotifyPropertyChanged("PopulateUIWidth");
+            }
+        }
+        /// <summary>
+        /// variable that controls window height
+        /// </summary>
+        public int Height
+        {
+            get { return 쌖싁; }
+            set
+            {
+                쌖싁 = value;
+                NotifyPropertyChanged("PopulateUIHeight");
+            }
+        }
+        /// <summary>
+        /// Getter and setter for btnLimitEnability
+        /// </summary>
+        public bool btnLimitEnability
+        {
+            get { return 쌖싎; }
+            set { 쌖싎 = value; NotifyPropertyChanged("btnLimitEnability"); }
+        }
+
+        public bool btnOCOLimitEnability
+        {
+            get { return 쌖싰; }
+            set { 쌖싰 = value; NotifyPropertyChanged("btnOCOLimitEnability"); }
+        }
+
+        public bool SLLimitbtnEnability
+        {
+            get { return 쌖슶; }
+            set { 쌖슶 = value; NotifyPropertyChanged("SLLimitbtnEnability"); }
+        }
+        public bool SLMarketbtnEnability
+        {
+            get { return 쌖슴; }
+            set { 쌖슴 = value; NotifyPropertyChanged("SLMarketbtnEnability"); }
+        }
+        internal string BuySellInd
+        {
+            get { return 쌖싯; }
+            set { 쌖싯 = value; NotifyPropertyChanged("BuySellInd"); }
+        }
+
+        /// <summary>
+        /// The BOW check box property. The login error is raised only on a false-to-true change
+        /// while BOW is not logged in. Re-setting true or clearing the box never raises it.
+        /// </summary>
+        public bool chkBOWOrder
+        {
+            get { return 쌖쌛; }
+            set
+            {
+                bool bPrevBOWStatus_PR177 = false;
+                bool boolBowNotLogin_PR177 = false;
+                // The old value must be captured before the field is overwritten, or the
+                // transition could not be detected.
+                bPrevBOWStatus_PR177 = 쌖쌛;
+                쌖쌛 = value;
+                NotifyPropertyChanged("chkBOWOrder");
+                if (bPrevBOWStatus_PR177 == false && chkBOWOrder)
+                {
+                    if (!싱.GETInstance.IsBOWLoggedIN)
+                        boolBowNotLogin_PR177 = true;
+                }
+                // 실 runs on every set, whether the value changed or not. The login message is
+                // written after it, so it is the last ErrorMsg this setter writes.
+                실();
+                if (boolBowNotLogin_PR177)
+                {
+                    ErrorMsg = CommonFrontEnd.Common.LogMessages.BOW_OTP_NOT_VALIDTED_CONTENT;
+                    boolBowNotLogin_PR177 = false;
+                }
+            }
+        }
+        public bool chkSplitOrder
+        {
+            get { return 쌖싂; }
+            set
+            {
+                쌖싂 = value;
+                NotifyPropertyChanged("chkSplitOrder");
+            }
+        }
+        public int SplitId
+        {
+            get { return 쌖쌒; }
+            set { 쌖쌒 = value; }
+        }
+        /// <summary>
+        /// Replacing the segment list raises a change notification. Items added to the existing
+        /// list are reported through the BindingList itself.
+        /// </summary>
+        public BindingList<string> ScripSegmentLst
+        {
+            get { return 쌖슺; }
+            set
+            {
+                쌖슺 = value;
+                NotifyPropertyChanged("LoadScripSegmentList");
+            }
+        }
+        public List<string> Exchange
+        {
+            get { return 쌖쌁; }
+
+            set
+            {
+                쌖쌁 = value;
+                NotifyPropertyChanged("Exchange");
+            }
+        }
+        /// <summary>
+        /// Replacing the list raises a notification, but changes made inside the same List instance
+        /// are not reported to bindings.
+        /// </summary>
+        public List<long> ScripCodeLst
+        {
+            get { return 쌖싊; }
+            set
+            {
+                쌖싊 = value;
+                NotifyPropertyChanged("OnExchangeCodeChangedEvent");
+            }
+        }
+        public List<string> OrderTypeList
+        {
+            get
+            {
+                return 쌖심;
+            }
+            set
+            {
+                쌖심 = value;
+                NotifyPropertyChanged("OrderTypeList");
+            }
+        }
+        /// <summary>
+        /// Replacing the symbol list raises a notification. Changes made inside the same list
+        /// instance are not reported.
+        /// </summary>
+        public List<string> ScripSymLst
+        {
+            get { return 쌖싽; }
+            set
+            {
+                쌖싽 = value;
+                NotifyPropertyChanged("OnSymbolChangedEvent");
+            }
+        }
+    }
+}

@@ -1,0 +1,917 @@
+using System;
+using System.Linq;
+using System.Windows;
+using System.Windows.Controls;
+using CommonFrontEnd.Common.Enumerations.Order;
+using CommonFrontEnd.Global;
+using CommonFrontEnd.View.Order;
+using CommonFrontEnd.ViewModel;
+
+namespace 슥
+{
+	internal partial class 쌊 : BaseViewModel
+	{
+		/// <summary>
+		/// Switches the entry screen between sell and buy from a key parameter; either of two
+		/// values selects each side, and null or any other value changes nothing.
+		/// </summary>
+		private void 신(object parameter)
+		{
+			if (parameter != null)
+			{
+				string text = Convert.ToString(parameter);
+				if (text == b.wn.슯싫() || text == b.wn.쌆슨())
+				{
+					IsSellRadioButtonFocus = true;
+					IsBuyRadioButtonFocus = false;
+					SellChecked = true;
+					BuyWindow.Execute(b.wn.슮싿());
+				}
+				else if (text == b.wn.슯십() || text == b.wn.쌆쌕())
+				{
+					IsSellRadioButtonFocus = false;
+					IsBuyRadioButtonFocus = true;
+					BuyChecked = true;
+					BuyWindow.Execute(b.wn.싩싖());
+				}
+			}
+		}
+
+		/// <summary>
+		/// Same mapping as the method above; only the order of clearing and setting the two focus
+		/// flags differs on the sell branch.
+		/// </summary>
+		private void 쌋(object parameter)
+		{
+			if (parameter != null)
+			{
+				string text = Convert.ToString(parameter);
+				if (text == b.wn.슯싫() || text == b.wn.쌆슨())
+				{
+					IsBuyRadioButtonFocus = false;
+					IsSellRadioButtonFocus = true;
+					SellChecked = true;
+					BuyWindow.Execute(b.wn.슮싿());
+				}
+				else if (text == b.wn.슯십() || text == b.wn.쌆쌕())
+				{
+					IsSellRadioButtonFocus = false;
+					IsBuyRadioButtonFocus = true;
+					BuyChecked = true;
+					BuyWindow.Execute(b.wn.싩싖());
+				}
+			}
+		}
+
+		/// <summary>
+		/// Steps the price in whichever of the two rate boxes has keyboard focus, using the tick
+		/// rules of the selected scrip code.
+		/// </summary>
+		private void 쌢(object parameter)
+		{
+			long result = 0L;
+			string text = b.wn.슱();
+			// Equity-style segments take the code and symbol from one pair of properties,
+			// derivative-style segments from another; any other segment keeps result at 0.
+			if (ScripSelectedSegment == ScripSegment.Equity.ToString() || ScripSelectedSegment == ScripSegment.Debt.ToString() || ScripSelectedSegment == ScripSegment.EGR.ToString() || ScripSelectedSegment == ScripSegment.NEquity.ToString())
+			{
+				result = ScripSelectedCode;
+				text = ScripSymSelected?.TrimStart(Array.Empty<char>()).TrimEnd(Array.Empty<char>());
+			}
+			else if (ScripSelectedSegment == ScripSegment.Derivative.ToString() || ScripSelectedSegment == ScripSegment.Currency.ToString() || ScripSelectedSegment == ScripSegment.Commodity.ToString())
+			{
+				result = ScripCodeSelected;
+				text = ScripIDSelected?.TrimStart(Array.Empty<char>()).TrimEnd(Array.Empty<char>());
+			}
+			if (쌖쌄.쌇싩.IsFocused)
+			{
+				string error = string.Empty;
+				ErrorMsg = string.Empty;
+				// The current text is validated before stepping so an invalid price is reported in
+				// ErrorMsg and never passed to RateKeyFunction.
+				CommonFrontEnd.Common.Validations.ValidatePrice1(Convert.ToString(result), 쌖쌄.쌇싩.Text, ref error, ref 쌖싈, 'R');
+				if (error != string.Empty)
+				{
+					ErrorMsg = error;
+					return;
+				}
+				if (Convert.ToString(parameter) == b.wn.쌆쌕())
+				{
+					쌖쌄.쌇싩.Text = CommonFrontEnd.Common.CommonFunctions.RateKeyFunction(쌖쌄.쌇싩.Text, result, b.wn.쌆쌕());
+				}
+				else if (Convert.ToString(parameter) == b.wn.쌆슨())
+				{
+					쌖쌄.쌇싩.Text = CommonFrontEnd.Common.CommonFunctions.RateKeyFunction(쌖쌄.쌇싩.Text, result, b.wn.쌆슨());
+				}
+			}
+			// The second box is handled independently of the first, so focus alone decides which
+			// box is stepped.
+			if (!쌖쌄.쌇싗.IsFocused)
+			{
+				return;
+			}
+			string error2 = string.Empty;
+			ErrorMsg = string.Empty;
+			CommonFrontEnd.Common.Validations.ValidatePrice1(Convert.ToString(result), 쌖쌄.쌇싗.Text, ref error2, ref 쌖싈, 'R');
+			if (error2 != string.Empty)
+			{
+				ErrorMsg = error2;
+			}
+			else if (Convert.ToString(parameter) == b.wn.쌆쌕())
+			{
+				쌖쌄.쌇싗.Text = CommonFrontEnd.Common.CommonFunctions.RateKeyFunction(쌖쌄.쌇싗.Text, result, b.wn.쌆쌕());
+			}
+			else if (Convert.ToString(parameter) == b.wn.쌆슨())
+			{
+				쌖쌄.쌇싗.Text = CommonFrontEnd.Common.CommonFunctions.RateKeyFunction(쌖쌄.쌇싗.Text, result, b.wn.쌆슨());
+			}
+		}
+
+		/// <summary>
+		/// Steps the order quantity by one market lot of the selected scrip, up or down depending
+		/// on the parameter, and writes it back to qty as text.
+		/// </summary>
+		private void 싧(object parameter)
+		{
+			long result = 0L;
+			string text = b.wn.슱();
+			int num = 0;
+			쌖신 = 0L;
+			// A non-numeric or empty qty parses as 0, so stepping starts from zero rather than
+			// failing.
+			long.TryParse(qty, out 쌖신);
+			if (ScripSelectedSegment == ScripSegment.Equity.ToString() || ScripSelectedSegment == ScripSegment.Debt.ToString() || ScripSelectedSegment == ScripSegment.EGR.ToString() || ScripSelectedSegment == ScripSegment.NEquity.ToString())
+			{
+				result = ScripSelectedCode;
+				text = ScripSymSelected?.TrimStart(Array.Empty<char>()).TrimEnd(Array.Empty<char>());
+			}
+			else if (ScripSelectedSegment == ScripSegment.Derivative.ToString() || ScripSelectedSegment == ScripSegment.Currency.ToString() || ScripSelectedSegment == ScripSegment.Commodity.ToString())
+			{
+				result = ScripCodeSelected;
+				text = ScripIDSelected?.TrimStart(Array.Empty<char>()).TrimEnd(Array.Empty<char>());
+			}
+			// Throws KeyNotFoundException when the scrip code is not in the master dictionary,
+			// including the default 0 left when the segment matched neither group above.
+			num = CommonFrontEnd.SharedMemories.MasterSharedMemory.objScripMasterDictAll[result].MarketLot;
+			if (Convert.ToString(parameter) == b.wn.쌆쌕())
+			{
+				쌖신 += num;
+			}
+			else if (Convert.ToString(parameter) == b.wn.쌆슨())
+			{
+				// Stepping down never leaves a zero or negative quantity: it falls back to one
+				// lot, e.g. qty 50 with lot 100 becomes 100 instead of -50.
+				쌖신 -= num;
+				if (!(쌖신 > 0))
+				{
+					쌖신 = num;
+				}
+			}
+			// Any parameter other than the two step keys leaves the parsed value unchanged, so qty
+			// is only normalised to its numeric text.
+			qty = Convert.ToString(쌖신);
+		}
+
+		/// <summary>
+		/// Applies the configured default-focus field to the control set of the current segment; a
+		/// non-null parameter makes this a no-op.
+		/// </summary>
+		public void 슻(object parameter)
+		{
+			if (parameter != null)
+			{
+				return;
+			}
+			// An empty or missing setting falls back to the scrip-id field.
+			if (!string.IsNullOrEmpty(UtilityOrderDetails.GETInstance.DefaultFocusOESettings))
+			{
+				DefaultFocusControlName = UtilityOrderDetails.GETInstance.DefaultFocusOESettings;
+			}
+			else
+			{
+				DefaultFocusControlName = b.wn.싉싾();
+			}
+			if (ScripSelectedSegment == b.wn.슶쌞())
+			{
+				if (DefaultFocusControlName == b.wn.싉싾())
+				{
+					쌖쌄?.쌇슳.Focus();
+					IsEquityDebtScripIdFocus = true;
+				}
+				else if (DefaultFocusControlName == b.wn.쌋싄())
+				{
+					// The code box is focused only when not already focused, so the call is not
+					// repeated on a box that has focus.
+					if (쌖쌄 != null && !쌖쌄.쌇싕.IsFocused)
+					{
+						쌖쌄?.쌇싕.Focus();
+					}
+					IsEquityDebtScripCodeFocus = true;
+				}
+				else if (DefaultFocusControlName == b.wn.슯싹())
+				{
+					쌖쌄?.쌝쌘.Focus();
+					IsOrderQtyFocus = true;
+				}
+				else if (DefaultFocusControlName == b.wn.쌢쌞())
+				{
+					쌖쌄?.쌇싗.Focus();
+					IsOrderRateFocus = true;
+				}
+			}
+			else if (ScripSelectedSegment == b.wn.쌛싎())
+			{
+				if (DefaultFocusControlName == b.wn.싉싾())
+				{
+					쌖쌄?.쌇슳.Focus();
+					IsEquityDebtScripIdFocus = true;
+				}
+				else if (DefaultFocusControlName == b.wn.쌋싄())
+				{
+					쌖쌄?.쌇싕.Focus();
+					IsEquityDebtScripCodeFocus = true;
+				}
+				else if (DefaultFocusControlName == b.wn.슯싹())
+				{
+					쌖쌄?.쌝쌘.Focus();
+					IsOrderQtyFocus = true;
+				}
+				else if (DefaultFocusControlName == b.wn.쌢쌞())
+				{
+					쌖쌄?.쌇싗.Focus();
+					IsOrderRateFocus = true;
+				}
+			}
+			else if (ScripSelectedSegment == b.wn.쌢쌣())
+			{
+				if (DefaultFocusControlName == b.wn.싉싾())
+				{
+					쌖쌄?.쌇싱.Focus();
+					IsCurDerScripIdFocus = true;
+				}
+				else if (DefaultFocusControlName == b.wn.쌋싄())
+				{
+					쌖쌄?.쌇싳.Focus();
+					IsCurDerScripCodeFocus = true;
+				}
+				else if (DefaultFocusControlName == b.wn.슯싹())
+				{
+					쌖쌄?.쌝쌘.Focus();
+					IsOrderQtyFocus = true;
+				}
+				else if (DefaultFocusControlName == b.wn.쌢쌞())
+				{
+					쌖쌄?.쌇싗.Focus();
+					IsOrderRateFocus = true;
+				}
+			}
+			else if (ScripSelectedSegment == b.wn.쌢싔())
+			{
+				if (DefaultFocusControlName == b.wn.싉싾())
+				{
+					쌖쌄?.쌇싱.Focus();
+					IsCurDerScripIdFocus = true;
+				}
+				else if (DefaultFocusControlName == b.wn.쌋싄())
+				{
+					쌖쌄?.쌇싳.Focus();
+					IsCurDerScripCodeFocus = true;
+				}
+				else if (DefaultFocusControlName == b.wn.슯싹())
+				{
+					쌖쌄?.쌝쌘.Focus();
+					IsOrderQtyFocus = true;
+				}
+				else if (DefaultFocusControlName == b.wn.쌢쌞())
+				{
+					쌖쌄?.쌇싗.Focus();
+					IsOrderRateFocus = true;
+				}
+			}
+			else if (ScripSelectedSegment == b.wn.싴슻())
+			{
+				if (DefaultFocusControlName == b.wn.싉싾())
+				{
+					쌖쌄?.쌇싱.Focus();
+					IsCurDerScripIdFocus = true;
+				}
+				else if (DefaultFocusControlName == b.wn.쌋싄())
+				{
+					쌖쌄?.쌇싳.Focus();
+					IsCurDerScripCodeFocus = true;
+				}
+				else if (DefaultFocusControlName == b.wn.슯싹())
+				{
+					쌖쌄?.쌝쌘.Focus();
+					IsOrderQtyFocus = true;
+				}
+				else if (DefaultFocusControlName == b.wn.쌢쌞())
+				{
+					쌖쌄?.쌇싗.Focus();
+					IsOrderRateFocus = true;
+				}
+			}
+			else if (ScripSelectedSegment == ScripSegment.EGR.ToString())
+			{
+				if (DefaultFocusControlName == b.wn.싉싾())
+				{
+					쌖쌄?.쌇슳.Focus();
+					IsEquityDebtScripIdFocus = true;
+				}
+				else if (DefaultFocusControlName == b.wn.쌋싄())
+				{
+					쌖쌄?.쌇싕.Focus();
+					IsEquityDebtScripCodeFocus = true;
+				}
+				else if (DefaultFocusControlName == b.wn.슯싹())
+				{
+					쌖쌄?.쌝쌘.Focus();
+					IsOrderQtyFocus = true;
+				}
+				else if (DefaultFocusControlName == b.wn.쌢쌞())
+				{
+					쌖쌄?.쌇싗.Focus();
+					IsOrderRateFocus = true;
+				}
+			}
+			else if (DefaultFocusControlName == b.wn.싉싾())
+			{
+				쌖쌄?.쌇슳.Focus();
+				IsEquityDebtScripIdFocus = true;
+			}
+		}
+
+		/// <summary>
+		/// Opens the block-deal information window, reusing an open instance so only one exists at
+		/// a time.
+		/// </summary>
+		public void 싉(object parameter)
+		{
+			BlockDealInfo blockDealInfo = Application.Current.Windows.OfType<BlockDealInfo>().FirstOrDefault();
+			NormalOrderEntry left = Application.Current.Windows.OfType<NormalOrderEntry>().FirstOrDefault();
+			if (blockDealInfo != null)
+			{
+				// A minimized instance is restored first, otherwise Show and Focus would leave it
+				// hidden in the taskbar.
+				if (blockDealInfo.WindowState == WindowState.Minimized)
+				{
+					blockDealInfo.WindowState = WindowState.Normal;
+				}
+				// Owner is set to the main window on both paths so the window stays above it and
+				// closes with it.
+				blockDealInfo.Owner = Application.Current.MainWindow;
+				blockDealInfo.Focus();
+				blockDealInfo.Show();
+				return;
+			}
+			blockDealInfo = new BlockDealInfo();
+			blockDealInfo.Owner = Application.Current.MainWindow;
+			blockDealInfo.Activate();
+			blockDealInfo.Show();
+			blockDealInfo.Focus();
+		}
+
+		/// <summary>
+		/// Tab-order settings for the entry-screen controls; each setter raises a change
+		/// notification so the bound TabIndex updates.
+		/// </summary>
+		public int BOWCheckTabIndex
+		{
+			get
+			{
+				return 쌓싻;
+			}
+			set
+			{
+				쌓싻 = value;
+				NotifyPropertyChanged(b.wn.슯쌑());
+			}
+		}
+
+		public int ddlSegmentTypeTabIndex
+		{
+			get
+			{
+				return 쌓쌡;
+			}
+			set
+			{
+				쌓쌡 = value;
+				NotifyPropertyChanged(b.wn.슯슰());
+			}
+		}
+
+		public int OCObtnLimitTabIndex
+		{
+			get
+			{
+				return 쌓싶;
+			}
+			set
+			{
+				쌓싶 = value;
+				NotifyPropertyChanged(b.wn.슯싑());
+			}
+		}
+
+		public int SLLimitBtnTabIndex
+		{
+			get
+			{
+				return 쌓슫;
+			}
+			set
+			{
+				쌓슫 = value;
+				NotifyPropertyChanged(b.wn.슯싓());
+			}
+		}
+
+		public int SLMktBtnTabIndex
+		{
+			get
+			{
+				return 쌓슯;
+			}
+			set
+			{
+				쌓슯 = value;
+				NotifyPropertyChanged(b.wn.슯싒());
+			}
+		}
+
+		public int EquityScripIDTabIndex
+		{
+			get
+			{
+				return 쌓쌉;
+			}
+			set
+			{
+				쌓쌉 = value;
+				NotifyPropertyChanged(b.wn.슯싢());
+			}
+		}
+
+		public int EquityScripCdTabIndex
+		{
+			get
+			{
+				return 쌓싍;
+			}
+			set
+			{
+				쌓싍 = value;
+				NotifyPropertyChanged(b.wn.슯쌖());
+			}
+		}
+
+		public int grpBuySellTabIndex
+		{
+			get
+			{
+				return 쌓싸;
+			}
+			set
+			{
+				쌓싸 = value;
+				NotifyPropertyChanged(b.wn.슯쌓());
+			}
+		}
+
+		public int rdoBuyTabIndex
+		{
+			get
+			{
+				return 쌓쌝;
+			}
+			set
+			{
+				쌓쌝 = value;
+				NotifyPropertyChanged(b.wn.슯습());
+			}
+		}
+
+		public int rdoSellTabIndex
+		{
+			get
+			{
+				return 쌓쌇;
+			}
+			set
+			{
+				쌓쌇 = value;
+				NotifyPropertyChanged(b.wn.슯싾());
+			}
+		}
+
+		public int TxtTotalLotTabIndex
+		{
+			get
+			{
+				return 쌓슿;
+			}
+			set
+			{
+				쌓슿 = value;
+				NotifyPropertyChanged(b.wn.슯슲());
+			}
+		}
+
+		public int TxtRevealedQtyTabIndex
+		{
+			get
+			{
+				return 쌓쌎;
+			}
+			set
+			{
+				쌓쌎 = value;
+				NotifyPropertyChanged(b.wn.슯쌙());
+			}
+		}
+
+		public int TxtRateTabIndex
+		{
+			get
+			{
+				return 쌓싷;
+			}
+			set
+			{
+				쌓싷 = value;
+				NotifyPropertyChanged(b.wn.슯싚());
+			}
+		}
+
+		public int RetTabIndex
+		{
+			get
+			{
+				return 쌓승;
+			}
+			set
+			{
+				쌓승 = value;
+				NotifyPropertyChanged(b.wn.슯쌠());
+			}
+		}
+
+		public int chkShortClientTabIndex
+		{
+			get
+			{
+				return 쌓쌂;
+			}
+			set
+			{
+				쌓쌂 = value;
+				NotifyPropertyChanged(b.wn.슯싖());
+			}
+		}
+
+		public int drpdwnShortClientTabIndex
+		{
+			get
+			{
+				return 쌓싞;
+			}
+			set
+			{
+				쌓싞 = value;
+				NotifyPropertyChanged(b.wn.슯쌅());
+			}
+		}
+
+		public int drpdwnBOWShortClientTabIndex
+		{
+			get
+			{
+				return 쌓싵;
+			}
+			set
+			{
+				쌓싵 = value;
+				NotifyPropertyChanged(b.wn.슯싀());
+			}
+		}
+
+		public int drpdwnClientTypeTabIndex
+		{
+			get
+			{
+				return 쌓싲;
+			}
+			set
+			{
+				쌓싲 = value;
+				NotifyPropertyChanged(b.wn.슯싛());
+			}
+		}
+
+		public int txtClientNameTabIndex
+		{
+			get
+			{
+				return 쌓싄;
+			}
+			set
+			{
+				쌓싄 = value;
+				NotifyPropertyChanged(b.wn.슯쌀());
+			}
+		}
+
+		public int ocoCheckTabIndex
+		{
+			get
+			{
+				return 쌓쌏;
+			}
+			set
+			{
+				쌓쌏 = value;
+				NotifyPropertyChanged(b.wn.슯슽());
+			}
+		}
+
+		public int txtOCOTriggerRateTabIndex
+		{
+			get
+			{
+				return 쌓싥;
+			}
+			set
+			{
+				쌓싥 = value;
+				NotifyPropertyChanged(b.wn.슯쌘());
+			}
+		}
+
+		public int btnRefreshTabIndex
+		{
+			get
+			{
+				return 쌓쌐;
+			}
+			set
+			{
+				쌓쌐 = value;
+				NotifyPropertyChanged(b.wn.슯슩());
+			}
+		}
+
+		public int btnLimitTabIndex
+		{
+			get
+			{
+				return 쌓슾;
+			}
+			set
+			{
+				쌓슾 = value;
+				NotifyPropertyChanged(b.wn.슯쌔());
+			}
+		}
+
+		public int BtnMarketTabIndex
+		{
+			get
+			{
+				return 쌓쌣;
+			}
+			set
+			{
+				쌓쌣 = value;
+				NotifyPropertyChanged(b.wn.슯슧());
+			}
+		}
+
+		public int BtnBlockDealTabIndex
+		{
+			get
+			{
+				return 쌓싔;
+			}
+			set
+			{
+				쌓싔 = value;
+				NotifyPropertyChanged(b.wn.슯싐());
+			}
+		}
+
+		public int TxtMktProfitPercentageTabIndex
+		{
+			get
+			{
+				return 쌓슼;
+			}
+			set
+			{
+				쌓슼 = value;
+				NotifyPropertyChanged(b.wn.슯쌈());
+			}
+		}
+
+		public int ChkEnblRevQtyTabIndex
+		{
+			get
+			{
+				return 쌓슷;
+			}
+			set
+			{
+				쌓슷 = value;
+				NotifyPropertyChanged(b.wn.쌉슥());
+			}
+		}
+
+		public int chkBox5LTabIndex
+		{
+			get
+			{
+				return 쌓쌊;
+			}
+			set
+			{
+				쌓쌊 = value;
+				NotifyPropertyChanged(b.wn.쌉싟());
+			}
+		}
+
+		/// <summary>
+		/// Unlike the other properties, this setter raises no change notification, so bindings do
+		/// not see new values.
+		/// </summary>
+		public int MyProperty
+		{
+			get
+			{
+				return 쌓쌌;
+			}
+			set
+			{
+				쌓쌌 = value;
+			}
+		}
+
+		public int btnSearchCorpActionTabIndex
+		{
+			get
+			{
+				return 쌓쌍;
+			}
+			set
+			{
+				쌓쌍 = value;
+				NotifyPropertyChanged(b.wn.쌉신());
+			}
+		}
+
+		public int btnOrderSliceCalcTabIndex
+		{
+			get
+			{
+				return 쌓싼;
+			}
+			set
+			{
+				쌓싼 = value;
+				NotifyPropertyChanged(b.wn.쌉쌋());
+			}
+		}
+
+		public int DerScripIdTabIndex
+		{
+			get
+			{
+				return 쌓스;
+			}
+			set
+			{
+				쌓스 = value;
+				NotifyPropertyChanged(b.wn.쌉쌢());
+			}
+		}
+
+		public int derivcodeTabIndex
+		{
+			get
+			{
+				return 쌓슸;
+			}
+			set
+			{
+				쌓슸 = value;
+				NotifyPropertyChanged(b.wn.쌉싧());
+			}
+		}
+
+		public int txtParticipantCodeTabIndex
+		{
+			get
+			{
+				return 쌓쌟;
+			}
+			set
+			{
+				쌓쌟 = value;
+				NotifyPropertyChanged(b.wn.쌉슻());
+			}
+		}
+
+		public int btnDerChainTabIndex
+		{
+			get
+			{
+				return 쌓싌;
+			}
+			set
+			{
+				쌓싌 = value;
+				NotifyPropertyChanged(b.wn.쌉싉());
+			}
+		}
+
+		public int cbInstrumentTypeTabIndex
+		{
+			get
+			{
+				return 쌓싫;
+			}
+			set
+			{
+				쌓싫 = value;
+				NotifyPropertyChanged(b.wn.쌉싡());
+			}
+		}
+
+		public int cbUnderLyingAssetTabIndex
+		{
+			get
+			{
+				return 쌓십;
+			}
+			set
+			{
+				쌓십 = value;
+				NotifyPropertyChanged(b.wn.쌉싁());
+			}
+		}
+
+		public int cbExpiryTabIndex
+		{
+			get
+			{
+				return 쌓싹;
+			}
+			set
+			{
+				쌓싹 = value;
+				NotifyPropertyChanged(b.wn.쌉싎());
+			}
+		}
+
+		public int cbStrikePriceTabIndex
+		{
+			get
+			{
+				return 쌓쌑;
+			}
+			set
+			{
+				쌓쌑 = value;
+				NotifyPropertyChanged(b.wn.쌉싰());
+			}
+		}
+
+		public int BtnBondCalcTabIndex
+		{
+			get
+			{
+				return 쌓슰;
+			}
+			set
+			{
+				쌓슰 = value;
+				NotifyPropertyChanged(b.wn.쌉슶());
+			}
+		}
+
+		/// <summary>
+		/// This setter raises no change notification, so a changed value reaches the view only when
+		/// the binding reads it again.
+		/// </summary>
+		public int txtMessageTabIndex
+		{
+			get
+			{
+				return 쌓싑;
+			}
+			set
+			{
+				쌓싑 = value;
+			}
+		}
+	}
+}

@@ -1,0 +1,65 @@
+Partial Class frmContractNseCurrency
+    Inherits GUI.cmpForm
+
+    Friend WithEvents Label1 As GUI.cmpLabel
+    Friend WithEvents Label2 As GUI.cmpLabel
+    Friend WithEvents Label3 As GUI.cmpLabel
+    Friend WithEvents Label4 As GUI.cmpLabel
+    Friend WithEvents Label5 As GUI.cmpLabel
+    Friend WithEvents Label6 As GUI.cmpLabel
+    Friend WithEvents Label7 As GUI.cmpLabel
+    Friend WithEvents Label8 As GUI.cmpLabel
+    Friend WithEvents Label9 As GUI.cmpLabel
+    Friend WithEvents Label10 As GUI.cmpLabel
+    Friend WithEvents Label11 As GUI.cmpLabel
+    Friend WithEvents Label12 As GUI.cmpLabel
+    Friend WithEvents Label13 As GUI.cmpLabel
+    Friend WithEvents Label14 As GUI.cmpLabel
+    Friend WithEvents Label15 As GUI.cmpLabel
+    Friend WithEvents Label16 As GUI.cmpLabel
+    Friend WithEvents Label17 As GUI.cmpLabel
+    Friend WithEvents Label18 As GUI.cmpLabel
+    Friend WithEvents Label19 As GUI.cmpLabel
+    Friend WithEvents Label20 As GUI.cmpLabel
+    Friend WithEvents Label21 As GUI.cmpLabel
+    Friend WithEvents Label22 As GUI.cmpLabel
+    Friend WithEvents Label23 As GUI.cmpLabel
+    Friend WithEvents Label24 As GUI.cmpLabel
+    Friend WithEvents Label25 As GUI.cmpLabel
+    Friend WithEvents Label26 As GUI.cmpLabel
+    Friend WithEvents Label27 As GUI.cmpLabel
+    Friend WithEvents Label28 As GUI.cmpLabel
+    Friend WithEvents Label29 As GUI.cmpLabel
+    Friend WithEvents Label30 As GUI.cmpLabel
+    Friend WithEvents ListView1 As System.Windows.Forms.ListView
+    Friend WithEvents Label31 As GUI.cmpLabel
+    Friend WithEvents Label32 As GUI.cmpLabel
+    Friend WithEvents Label33 As GUI.cmpLabel
+    Friend WithEvents TextBox1 As GUI.cmpTextbox
+    Friend WithEvents Label34 As GUI.cmpLabel
+    Friend WithEvents TextBox2 As GUI.cmpTextbox
+    Friend WithEvents TextBox3 As GUI.cmpTextbox
+    Friend WithEvents TextBox4 As GUI.cmpTextbox
+    Friend WithEvents TextBox5 As GUI.cmpTextbox
+    Friend WithEvents TextBox6 As GUI.cmpTextbox
+    Friend WithEvents TextBox7 As GUI.cmpTextbox
+    Friend WithEvents TextBox8 As GUI.cmpTextbox
+    Friend WithEvents TextBox9 As GUI.cmpTextbox
+    Friend WithEvents TextBox10 As GUI.cmpTextbox
+    Friend WithEvents TextBox11 As GUI.cmpTextbox
+    Friend WithEvents TextBox12 As GUI.cmpTextbox
+    Friend WithEvents TextBox13 As GUI.cmpTextbox
+    Friend WithEvents TextBox14 As GUI.cmpTextbox
+    Friend WithEvents TextBox15 As GUI.cmpTextbox
+    Friend WithEvents TextBox16 As GUI.cmpTextbox
+    Friend WithEvents TextBox17 As GUI.cmpTextbox
+    Friend WithEvents TextBox18 As GUI.cmpTextbox
+    Friend WithEvents TextBox19 As GUI.cmpTextbox
+    Friend WithEvents TextBox20 As GUI.cmpTextbox
+    Friend WithEvents Panel1 As GUI.cmpPanel
+    Friend WithEvents TextBox21 As GUI.cmpTextbox
+    Friend WithEvents TextBox22 As GUI.cmpTextbox
+    Friend WithEvents TextBox23 As GUI.cmpTextbox
+    Friend WithEvents TextBox24 As GUI.cmpTextbox
+
+End Class

@@ -1,0 +1,49 @@
+Partial Class frmContractZALVITROComm
+    Inherits GUI.cmpForm
+
+    Friend WithEvents txtBCCNearMonthContract As GUI.cmpTextbox
+    Friend WithEvents lblMCNearMonthContract As GUI.cmpLabel
+    Friend WithEvents txtBCCPriceTick As GUI.cmpTextbox
+    Friend WithEvents txtBCCBoardLot As GUI.cmpTextbox
+    Friend WithEvents txtBCCQuotationMetric As GUI.cmpTextbox
+    Friend WithEvents txtBCCQuotationUnit As GUI.cmpTextbox
+    Friend WithEvents lblMCPriceTick As GUI.cmpLabel
+    Friend WithEvents lblMCBoardLot As GUI.cmpLabel
+    Friend WithEvents lblMCQuotationMetric As GUI.cmpLabel
+    Friend WithEvents lblMCQuotationUnit As GUI.cmpLabel
+    Friend WithEvents txtBCCBasePrice As GUI.cmpTextbox
+    Friend WithEvents txtBCCCommodityGroup As GUI.cmpTextbox
+    Friend WithEvents lblMCBasePrice As GUI.cmpLabel
+    Friend WithEvents lblMCCommodityGroup As GUI.cmpLabel
+    Friend WithEvents txtBCCUnderlyingAsset As GUI.cmpTextbox
+    Friend WithEvents lblMCCommodityAsset As GUI.cmpLabel
+    Friend WithEvents txtBCCCommodityAsset As GUI.cmpTextbox
+    Friend WithEvents lblUnderlyingAsset As GUI.cmpLabel
+    Friend WithEvents txtMCInstrumentId As GUI.cmpTextbox
+    Friend WithEvents lblInstrumentId As GUI.cmpLabel
+    Friend WithEvents txtBCCToken As GUI.cmpTextbox
+    Friend WithEvents txtBCCInstrumentName As GUI.cmpTextbox
+    Friend WithEvents txtBCCContractCode As GUI.cmpTextbox
+    Friend WithEvents txtBCCExpiryDate As GUI.cmpTextbox
+    Friend WithEvents txtBCCStrikePrice As GUI.cmpTextbox
+    Friend WithEvents txtBCCOptionType As GUI.cmpTextbox
+    Friend WithEvents lnlMCToken As GUI.cmpLabel
+    Friend WithEvents lblMCInstrumentName As GUI.cmpLabel
+    Friend WithEvents lblMCContractCode As GUI.cmpLabel
+    Friend WithEvents lblMCExpiryDate As GUI.cmpLabel
+    Friend WithEvents lblMCStrikePrice As GUI.cmpLabel
+    Friend WithEvents lblMCOptionType As GUI.cmpLabel
+    Friend WithEvents lblDPR As GUI.cmpLabel
+    Friend WithEvents txtBCCContractDescription As GUI.cmpTextbox
+    Friend WithEvents txtBCCField4 As GUI.cmpTextbox
+    Friend WithEvents lblSpecification As GUI.cmpLabel
+    Friend WithEvents txtBCCGeneralNumerator As GUI.cmpTextbox
+    Friend WithEvents lblGeneralNumerator As GUI.cmpLabel
+    Friend WithEvents lblGeneralDenominator As GUI.cmpLabel
+    Friend WithEvents txtBCCGeneralDenominator As GUI.cmpTextbox
+    Friend WithEvents txtBCCPriceDenominator As GUI.cmpTextbox
+    Friend WithEvents txtBCCPriceNumerator As GUI.cmpTextbox
+    Friend WithEvents lblPriceNumerator As GUI.cmpLabel
+    Friend WithEvents lblPriceDenominator As GUI.cmpLabel
+    Friend WithEvents pnlAllControls As GUI.cmpPanel
+End Class

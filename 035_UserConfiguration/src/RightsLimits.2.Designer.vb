@@ -1,0 +1,54 @@
+Partial Public Class RightsLimits
+    Inherits GUI.cmpUserControl
+
+    Friend WithEvents txtGroupLimit As GUI.cmpTextbox
+    Friend WithEvents cmpTextbox4 As GUI.cmpTextbox
+    Friend WithEvents cmpTextbox3 As GUI.cmpTextbox
+    Friend WithEvents cmpTextbox1 As GUI.cmpTextbox
+    Friend WithEvents cmpLabel9 As GUI.cmpLabel
+    Friend WithEvents lblGroupLimit As GUI.cmpLabel
+    Friend WithEvents cmpLabel8 As GUI.cmpLabel
+    Friend WithEvents cmpLabel7 As GUI.cmpLabel
+    Friend WithEvents cmpLabel4 As GUI.cmpLabel
+    Friend WithEvents cmpLabel3 As GUI.cmpLabel
+    Friend WithEvents cmpLabel11 As GUI.cmpLabel
+    Friend WithEvents cmpLabel13 As GUI.cmpLabel
+    Friend WithEvents cmpTextbox7 As GUI.AutoCompleteTextBox
+    Friend WithEvents cmpLabel18 As GUI.cmpLabel
+    Friend WithEvents cmpTextbox6 As GUI.cmpTextbox
+    Friend WithEvents cmpLabel17 As GUI.cmpLabel
+    Friend WithEvents cmpTextbox5 As GUI.cmpTextbox
+    Friend WithEvents cmpLabel19 As GUI.cmpLabel
+    Friend WithEvents cmpPanel As GUI.cmpPanel
+    Friend WithEvents cmdEnter As GUI.cmpButton
+    Friend WithEvents cmpTextbox8 As GUI.cmpTextbox
+    Friend WithEvents cmpButton2 As GUI.cmpButton
+    Friend WithEvents btnSetItemRights As GUI.cmpButton
+    Friend WithEvents cmpLabel5 As GUI.cmpLabel
+    Friend WithEvents cmpLabel6 As GUI.cmpLabel
+    Friend WithEvents cmpLabel10 As GUI.cmpLabel
+    Friend WithEvents cmpLabel12 As GUI.cmpLabel
+    Friend WithEvents cmpLabel37 As GUI.cmpLabel
+    Friend WithEvents cmpButton6 As GUI.cmpButton
+    Friend WithEvents grbSignInFrequency As GUI.cmpGroupBox
+    Friend WithEvents rbSignEveryTime As GUI.cmpRadioButton
+    Friend WithEvents rbSetHours As GUI.cmpRadioButton
+    Friend WithEvents cbxDefaultIsCow As GUI.cmpCheckbox
+    Friend WithEvents pnlTests As GUI.cmpPanel
+    Friend WithEvents txtTestLimit As GUI.cmpTextbox
+    Friend WithEvents btnTestSave As GUI.cmpButton
+    Friend WithEvents dgvSecondLevel As GUI.cmpTextbox
+    Friend WithEvents cbxUserTypes As GUI.cmpCombobox
+    Friend WithEvents cmpLabel39 As GUI.cmpLabel
+    Friend WithEvents cmpLabel40 As GUI.cmpLabel
+    Friend WithEvents lboxOptionsInTest As System.Windows.Forms.ListBox
+    Friend WithEvents txtLegEntityList As GUI.cmpTextbox
+    Friend WithEvents dtDateOfNextSignIn As System.Windows.Forms.DateTimePicker
+    Friend WithEvents txtAuthorisedPerson As GUI.cmpTextbox
+    Friend WithEvents cbxCanEditHedgeAccount As GUI.cmpCheckbox
+    Friend WithEvents ckCanEditBreakDate As GUI.cmpCheckbox
+    Friend WithEvents ckCreateTransactions As GUI.cmpCheckbox
+    Friend WithEvents ckCanAssignCP As GUI.cmpCheckbox
+    Friend WithEvents cbxSignInRequired As GUI.cmpCheckbox
+    Friend WithEvents cmpCheckbox1 As GUI.cmpCheckbox
+End Class

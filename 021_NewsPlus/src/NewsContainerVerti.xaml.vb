@@ -130,15 +130,15 @@ Partial Public Class NewsContainerVerti
         For lintRow = 0 To lTableItemMaster.Rows.Count - 1
             ' The table must have TITLE, URL, LastUpdateTime and IsRead columns. URL also fills
             ' the summary, so the tooltip shows the address.
-            Dim lobjItem As New NewsItem(lTableItemMaster(lintRow).Item("TITLE"), lTableItemMaster(lintRow).Item("URL"), lTableItemMaster(lintRow).Item("URL"), lTableItemMaster(lintRow).Item("LastUpdateTime"))
+            Dim lobjItem As New NewsItem(lTableItemMaster.Rows(lintRow).Item("TITLE"), lTableItemMaster.Rows(lintRow).Item("URL"), lTableItemMaster.Rows(lintRow).Item("URL"), lTableItemMaster.Rows(lintRow).Item("LastUpdateTime"))
 
-            If lTableItemMaster.Rows.Count > 0 AndAlso lTableItemMaster(lintRow).Item("IsRead") = 1 Then
+            If lTableItemMaster.Rows.Count > 0 AndAlso lTableItemMaster.Rows(lintRow).Item("IsRead") = 1 Then
                 lobjItem.SetBrush(1)
             Else
                 ' DateDiff counts minutes from now to LastUpdateTime, so a past time gives a
                 ' negative value. Updated 10 minutes ago gives -10 and brush 3; only times 30 or
                 ' more minutes ahead get brush 2.
-                If DateDiff(DateInterval.Minute, Date.Now, CDate(lTableItemMaster(lintRow).Item("LastUpdateTime"))) < 30 Then
+                If DateDiff(DateInterval.Minute, Date.Now, CDate(lTableItemMaster.Rows(lintRow).Item("LastUpdateTime"))) < 30 Then
                 lobjItem.SetBrush(3)
                 Else
                     lobjItem.SetBrush(2)

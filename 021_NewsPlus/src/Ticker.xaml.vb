@@ -45,7 +45,7 @@ Public Class Ticker
         Dim lstrDisclaimer As New StringBuilder()
 
         For lintLoop As Integer = 0 To dtNews.Rows.Count - 1
-            lstrDisclaimer.Append(dtNews(lintLoop).Item("TITLE"))
+            lstrDisclaimer.Append(dtNews.Rows(lintLoop).Item("TITLE"))
             lstrDisclaimer.Append(" ~ ")
         Next
 

@@ -568,4 +568,82 @@ Partial Public Class UserControl1
             End If
         Next
     End Sub
+    ''' <summary>
+    ''' Calling Functions based on the parameters
+    ''' </summary>
+    ''' <param name="pobjDeniedHash">Denied dynamic menu hash</param>
+    ''' <param name="pobjGrantHash">Granted dynamic menu hash</param>
+    ''' <remarks></remarks>
+    Public Sub DynamicMenu(ByVal pobjDeniedHash As System.Collections.ArrayList, ByVal pobjGrantHash As System.Collections.ArrayList)
+        ' The denied list wins whenever it has entries, even when grants are also given. With both
+        ' lists empty, the granted path runs with an empty list. Neither argument may be Nothing.
+        If pobjGrantHash.Count = 0 AndAlso pobjDeniedHash.Count = 0 Then
+            VisiblebasedonDynamic(pobjGrantHash)
+        ElseIf pobjGrantHash.Count <> 0 AndAlso pobjDeniedHash.Count <> 0 Then
+            CollapsedbasedonDynamic(pobjDeniedHash)
+        ElseIf pobjGrantHash.Count <> 0 Then
+            VisiblebasedonDynamic(pobjGrantHash)
+        ElseIf pobjDeniedHash.Count <> 0 Then
+            CollapsedbasedonDynamic(pobjDeniedHash)
+        End If
+
+    End Sub
+    ''' <summary>
+    ''' To navigate the ribbon components using the shortcut keys
+    ''' </summary>
+    ''' <param name="e"></param>
+    ''' <remarks></remarks>
+    Public Sub MyRibbon_KeyDown(e As System.Windows.Forms.KeyEventArgs)
+        Dim breturn As Boolean = Me._mainRibbon.IsFocused
+        ' The ribbon takes focus before any key is checked, so a key with no mapping still leaves
+        ' focus on the ribbon.
+        _mainRibbon.Focus()
+        ' Only KeyCode is compared, so modifier keys are ignored; Ctrl+M acts like M. Windows
+        ' Forms key arguments are taken so that a Windows Forms key handler can forward them.
+        If e.KeyCode = Keys.M Then
+            Keyboard.Focus(_mainRibbon)
+            ' Setting the logical focus as well as the keyboard focus keeps the target focused
+            ' when its focus scope is entered again.
+            FocusManager.SetFocusedElement(_mainRibbon, _mainRibbon)
+            _applicationMenu.BringIntoView()
+        ElseIf e.KeyCode = Keys.Q Then
+            Keyboard.Focus(QuickAccessToolbar)
+            FocusManager.SetFocusedElement(QuickAccessToolbar, QuickAccessToolbar)
+            QuickAccessToolbar.BringIntoView()
+        ElseIf e.KeyCode = Keys.F Then
+            Keyboard.Focus(FilterApp)
+            FocusManager.SetFocusedElement(FilterApp, FilterApp)
+            FilterApp.BringIntoView()
+        ElseIf e.KeyCode = Keys.V Then
+            Keyboard.Focus(ViewBtn)
+            FocusManager.SetFocusedElement(ViewBtn, ViewBtn)
+            ViewBtn.BringIntoView()
+        ElseIf e.KeyCode = Keys.S Then
+            Keyboard.Focus(SortTab)
+            FocusManager.SetFocusedElement(SortTab, SortTab)
+            SortTab.BringIntoView()
+        ElseIf e.KeyCode = Keys.A Then
+            Keyboard.Focus(AboutTab)
+            FocusManager.SetFocusedElement(AboutTab, AboutTab)
+            AboutTab.BringIntoView()
+        ElseIf e.KeyCode = Keys.E Then
+            Keyboard.Focus(ApplicationDescription)
+            FocusManager.SetFocusedElement(ApplicationDescription, ApplicationDescription)
+            ApplicationDescription.BringIntoView()
+        ElseIf e.KeyCode = Keys.T Then
+            Keyboard.Focus(TicketsTab)
+            FocusManager.SetFocusedElement(TicketsTab, TicketsTab)
+            TicketsTab.BringIntoView()
+        End If
+    End Sub
+    ''' <summary>
+    ''' used to clear the filters
+    ''' </summary>
+    ''' <param name="e"></param>
+    ''' <param name="eventargs"></param>
+    ''' <remarks></remarks>
+    Private Sub ClearFilters_onClicked(ByVal e As Object, ByVal eventargs As System.Windows.RoutedEventArgs)
+        ClearAllFilters()
+    End Sub
+
 End Class

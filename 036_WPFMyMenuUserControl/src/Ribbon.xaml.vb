@@ -369,4 +369,520 @@ Partial Public Class UserControl1
 
 #End Region
 
+#Region "Menu Items"
+    ''' <summary>
+    ''' Each item of the application menu in UserControl1.xaml raises its event through one of these,
+    ''' in the same way as the handlers above.
+    ''' </summary>
+    Private Sub LockTerminal_onClicked()
+        RaiseEvent LockTerminal_Clicked()
+    End Sub
+
+    Private Sub ChangePassword_onClicked()
+        RaiseEvent ChangePassword_Clicked()
+    End Sub
+
+    Private Sub ChangeTransactionPassword_onClicked()
+        RaiseEvent ChangeTransactionPassword_Clicked()
+    End Sub
+
+    Private Sub ChangeAuthenticationImage_onClicked()
+        RaiseEvent ChangeAuthenticationImage_Clicked()
+    End Sub
+
+    Private Sub DownloadMasters_onClicked()
+        RaiseEvent DownloadMasters_Clicked()
+    End Sub
+
+    Private Sub MessageLog_onClicked()
+        RaiseEvent MessageLog_Clicked()
+    End Sub
+
+    Private Sub Freeze_onClicked()
+        RaiseEvent Freeze_Clicked()
+    End Sub
+
+    Private Sub Myhome_onClicked()
+        RaiseEvent Myhome_Clicked()
+    End Sub
+
+    Private Sub MultipleMarketWatch_onClicked()
+        RaiseEvent MultipleMarketWatch_Clicked()
+    End Sub
+
+    Private Sub DownloadTouchLineScripts_onClicked()
+        RaiseEvent DownloadTouchLineScripts_Clicked()
+    End Sub
+
+    Private Sub ListFormula_onClicked()
+        RaiseEvent ListFormula_Clicked()
+    End Sub
+
+    Private Sub ZALVITROAuctions_onClicked()
+        RaiseEvent ZALVITROAuctions_Clicked()
+    End Sub
+
+    Private Sub BSEEGRAuctions_onClicked()
+        RaiseEvent BSEEGRAuctions_Clicked()
+    End Sub
+
+    Private Sub NSEAuctions_onClicked()
+        RaiseEvent NSEAuctions_Clicked()
+    End Sub
+
+    Private Sub MarketDepth_onClicked()
+        RaiseEvent MarketDepth_Clicked()
+    End Sub
+
+    Private Sub CombinedMarketDepth_onClicked()
+        RaiseEvent CombinedMarketDepth_Clicked()
+    End Sub
+
+    Private Sub Charts_onClicked()
+        RaiseEvent Charts_Clicked()
+    End Sub
+
+    Private Sub ZALVITROCharts_onClicked()
+        RaiseEvent ZALVITROCharts_Clicked()
+    End Sub
+
+    Private Sub DetailsSecurityContract_onClicked()
+        RaiseEvent DetailsSecurityContract_Clicked()
+    End Sub
+
+    Private Sub SpanMargin_onClicked()
+        RaiseEvent SpanMargin_Clicked()
+    End Sub
+
+    Private Sub OptionChain_onClicked()
+        RaiseEvent OptionChain_Clicked()
+    End Sub
+
+    Private Sub MostActiveByVolume_onClicked()
+        RaiseEvent MostActiveByVolume_Clicked()
+    End Sub
+
+    Private Sub MostActiveByValue_onClicked()
+        RaiseEvent MostActiveByValue_Clicked()
+    End Sub
+
+    Private Sub TopGainers_onClicked()
+        RaiseEvent TopGainers_Clicked()
+    End Sub
+
+    Private Sub TopLosers_onClicked()
+        RaiseEvent TopLosers_Clicked()
+    End Sub
+
+    Private Sub MarketMovement_onClicked()
+        RaiseEvent MarketMovement_Clicked()
+    End Sub
+
+    Private Sub IndicesByQuarter_onClicked()
+        RaiseEvent IndicesByQuarter_Clicked()
+    End Sub
+
+    Private Sub UserAlertDetails_onClicked()
+        RaiseEvent UserAlertDetails_Clicked()
+    End Sub
+
+    Private Sub ManualQuoteEntry_onClicked()
+        RaiseEvent ManualQuoteEntry_Clicked()
+    End Sub
+
+    Private Sub MyOrderBook_onClicked()
+        RaiseEvent MyOrderBook_Clicked()
+    End Sub
+
+    Private Sub MyTradeBook_onClicked()
+        RaiseEvent MyTradeBook_Clicked()
+    End Sub
+
+    Private Sub MyNetPosition_onClicked()
+        RaiseEvent MyNetPosition_Clicked()
+    End Sub
+
+    Private Sub MyTradeNetPosition_onClicked()
+        RaiseEvent MyTradeNetPosition_Clicked()
+    End Sub
+
+    Private Sub ActivityLog_onClicked()
+        RaiseEvent ActivityLog_Clicked()
+    End Sub
+
+    Private Sub ShowTradeTicker_onClicked()
+        RaiseEvent ShowTradeTicker_Clicked()
+    End Sub
+
+    Private Sub MyMargins_onClicked()
+        RaiseEvent MyMargins_Clicked()
+    End Sub
+
+    Private Sub SPHolding_onClicked()
+        RaiseEvent SPHolding_Clicked()
+    End Sub
+
+    Private Sub ClientReport_onClicked()
+        RaiseEvent ClientReport_Clicked()
+    End Sub
+
+    Private Sub DownloadOrders_onClicked()
+        RaiseEvent DownloadOrders_Clicked()
+    End Sub
+
+    Private Sub DownloadTrades_onClicked()
+        RaiseEvent DownloadTrades_Clicked()
+    End Sub
+
+    Private Sub ZALROROSummary_onClicked()
+        RaiseEvent ZALROROSummary_Clicked()
+    End Sub
+
+    Private Sub MySLBTrades_onClicked()
+        RaiseEvent MySLBTrades_Clicked()
+    End Sub
+
+    Private Sub MySLBOI_onClicked()
+        RaiseEvent MySLBOI_Clicked()
+    End Sub
+
+    Private Sub MySLBMktData_onClicked()
+        RaiseEvent MySLBMktData_Clicked()
+    End Sub
+
+    Private Sub MySLBOIData_onClicked()
+        RaiseEvent MySLBOIData_Clicked()
+    End Sub
+
+    Private Sub MySLBNEWTRADEDWD_onClicked()
+        RaiseEvent MySLBNEWTRADEDWD_Clicked()
+    End Sub
+
+    Private Sub MyInstitutionalTrades_onClicked()
+        RaiseEvent MyInstitutionalTrades_Clicked()
+    End Sub
+
+    Private Sub ListExercise_onClicked()
+        RaiseEvent ListExercise_Clicked()
+    End Sub
+
+    Private Sub BhavCopy_onClicked()
+        RaiseEvent BhavCopy_Clicked()
+    End Sub
+
+    Private Sub SpotPrice_onClicked()
+        RaiseEvent SpotPrice_Clicked()
+    End Sub
+
+    Private Sub NCDEXWarehouseDetails_onClicked()
+        RaiseEvent NCDEXWarehouseDetails_Clicked()
+    End Sub
+
+    Private Sub NMCEWarehouseDetails_onClicked()
+        RaiseEvent NMCEWarehouseDetails_Clicked()
+    End Sub
+
+    Private Sub AllOrdersandTradeMessages_onClicked()
+        RaiseEvent AllOrdersandTradeMessages_Clicked()
+    End Sub
+
+    Private Sub AutoOrderSlicing_onClicked()
+        RaiseEvent AutoOrderSlicing_Clicked()
+    End Sub
+
+    Private Sub ArbitragePortfolio_onClicked()
+        RaiseEvent ArbitragePortfolio_Clicked()
+    End Sub
+
+    Private Sub Portfolio_onClicked()
+        RaiseEvent Portfolio_Clicked()
+    End Sub
+
+    Private Sub PortfolioMapping_onClicked()
+        RaiseEvent PortfolioMapping_Clicked()
+    End Sub
+
+    Private Sub MarginSummary_onClicked()
+        RaiseEvent MarginSummary_Clicked()
+    End Sub
+
+    Private Sub TurnOverSummary_onClicked()
+        RaiseEvent TurnOverSummary_Clicked()
+    End Sub
+
+    Private Sub LimitsSummary_onClicked()
+        RaiseEvent LimitsSummary_Clicked()
+    End Sub
+
+    Private Sub AdminReport_onClicked()
+        RaiseEvent AdminReport_Clicked()
+    End Sub
+
+    Private Sub SendMessages_onClicked()
+        RaiseEvent SendMessages_Clicked()
+    End Sub
+
+    Private Sub ViewClientMasters_onClicked()
+        RaiseEvent ViewClientMasters_Clicked()
+    End Sub
+
+    Private Sub Admin_onClicked()
+        RaiseEvent Admin_Clicked()
+    End Sub
+
+    Private Sub Users_onClicked()
+        RaiseEvent Users_Clicked()
+    End Sub
+
+    Private Sub IPAddress_onClicked()
+        RaiseEvent IPAddress_Clicked()
+    End Sub
+
+    Private Sub UserExchangeIdentifier_onClicked()
+        RaiseEvent UserExchangeIdentifier_Clicked()
+    End Sub
+
+    Private Sub UserPrefExch_onClicked()
+        RaiseEvent UserPrefExch_Clicked()
+    End Sub
+
+    Private Sub EmployeeUsers_onClicked()
+        RaiseEvent EmployeeUsers_Clicked()
+    End Sub
+
+    Private Sub TradingRights_onClicked()
+        RaiseEvent TradingRights_Clicked()
+    End Sub
+
+    Private Sub UserDeposit_onClicked()
+        RaiseEvent UserDeposit_Clicked()
+    End Sub
+
+    Private Sub NewUserDeposit_onClicked()
+        RaiseEvent NewUserDeposit_Clicked()
+    End Sub
+
+    Private Sub Margins_onClicked()
+        RaiseEvent Margins_Clicked()
+    End Sub
+
+    Private Sub Limits_onClicked()
+        RaiseEvent Limits_Clicked()
+    End Sub
+
+    Private Sub MarkToMarket_onClicked()
+        RaiseEvent MarkToMarket_Clicked()
+    End Sub
+
+    Private Sub UserRiskPreferences_onClicked()
+        RaiseEvent UserRiskPreferences_Clicked()
+    End Sub
+
+    Private Sub CreateProductBasket_onClicked()
+        RaiseEvent CreateProductBasket_Clicked()
+    End Sub
+
+    Private Sub ProductBasketMapping_onClicked()
+        RaiseEvent ProductBasketMapping_Clicked()
+    End Sub
+
+    Private Sub Profiles_onClicked()
+        RaiseEvent Profiles_Clicked()
+    End Sub
+
+    Private Sub Settings_onClicked()
+        RaiseEvent Settings_Clicked()
+    End Sub
+
+    Private Sub ListLoginInfo_onClicked()
+        RaiseEvent ListLoginInfo_Clicked()
+    End Sub
+
+    Private Sub UserGroupLevel_onClicked()
+        RaiseEvent UserGroupLevel_Clicked()
+    End Sub
+
+    Private Sub ZALVITROSurveillance_onClicked()
+        RaiseEvent ZALVITROSurveillance_Clicked()
+    End Sub
+
+    Private Sub RolesAndActions_onClicked()
+        RaiseEvent RolesAndActions_Clicked()
+    End Sub
+
+    Private Sub RolesAndUsers_onClicked()
+        RaiseEvent RolesAndUsers_Clicked()
+    End Sub
+
+    Private Sub DownloadBankTransaction_onClicked()
+        RaiseEvent DownloadBankTransaction_Clicked()
+    End Sub
+
+    Private Sub DownloadDepositTransactions_onClicked()
+        RaiseEvent DownloadDepositTransactions_Clicked()
+    End Sub
+
+    Private Sub DownloadUserPayoutTransaction_onClicked()
+        RaiseEvent DownloadUserPayoutTransaction_Clicked()
+    End Sub
+
+    Private Sub DownloadDPRelease_onClicked()
+        RaiseEvent DownloadDPRelease_Clicked()
+    End Sub
+
+    Private Sub DownloadPaymentRelease_onClicked()
+        RaiseEvent DownloadPaymentRelease_Clicked()
+    End Sub
+
+    Private Sub AddDMATAccountNumber_onClicked()
+        RaiseEvent AddDMATAccountNumber_Clicked()
+    End Sub
+
+    Private Sub AddUserBankDetails_onClicked()
+        RaiseEvent AddUserBankDetails_Clicked()
+    End Sub
+
+    Private Sub MaintainBankAccount_onClicked()
+        RaiseEvent MaintainBankAccount_Clicked()
+    End Sub
+
+    Private Sub MaintainDPAccount_onClicked()
+        RaiseEvent MaintainDPAccount_Clicked()
+    End Sub
+
+    Private Sub Status_onClicked()
+        RaiseEvent Status_Clicked()
+    End Sub
+
+    Private Sub UserSettings_onClicked()
+        RaiseEvent UserSettings_Clicked()
+    End Sub
+
+    Private Sub UserConfigurations_onClicked()
+        RaiseEvent UserConfigurations_Clicked()
+    End Sub
+
+    Private Sub ExchangeStatus_onClicked()
+        RaiseEvent ExchangeStatus_Clicked()
+    End Sub
+
+    Private Sub KeyMapping_onClicked()
+        RaiseEvent KeyMapping_Clicked()
+    End Sub
+
+    Private Sub OpenKeyMap_onClicked()
+        RaiseEvent OpenKeyMap_Clicked()
+    End Sub
+
+    Private Sub DownloadUpdates_onClicked()
+        RaiseEvent DownloadUpdates_Clicked()
+    End Sub
+
+    Private Sub RollBack_onClicked()
+        RaiseEvent RollBack_Clicked()
+    End Sub
+
+    Private Sub OptionsCalculator_onClicked()
+        RaiseEvent OptionsCalculator_Clicked()
+    End Sub
+
+    Private Sub NewsPlus_onClicked()
+        RaiseEvent NewsPlus_Clicked()
+    End Sub
+
+    Private Sub DPTransfer_onClicked()
+        RaiseEvent DPTransfer_Clicked()
+    End Sub
+
+    Private Sub ELRANIXFunds_onClicked()
+        RaiseEvent ELRANIXFunds_Clicked()
+    End Sub
+
+    Private Sub ELRANIXStocks_onClicked()
+        RaiseEvent ELRANIXStocks_Clicked()
+    End Sub
+
+    Private Sub FixedDepositReport_onClicked()
+        RaiseEvent FixedDepositReport_Clicked()
+    End Sub
+
+    Private Sub InsuranceReport_onClicked()
+        RaiseEvent InsuranceReport_Clicked()
+    End Sub
+
+    Private Sub MyPaymentsBook_onClicked()
+        RaiseEvent MyPaymentsBook_Clicked()
+    End Sub
+
+    Private Sub TransferFunds_onClicked()
+        RaiseEvent TransferFunds_Clicked()
+    End Sub
+
+    Private Sub CorporateInformation_onClicked()
+        RaiseEvent CorporateInformation_Clicked()
+    End Sub
+
+    Private Sub AddNewLink_onClicked()
+        RaiseEvent AddNewLink_Clicked()
+    End Sub
+
+    Private Sub TileHorizontal_onClicked()
+        RaiseEvent TileHorizontal_Clicked()
+    End Sub
+
+    Private Sub TileVertical_onClicked()
+        RaiseEvent TileVertical_Clicked()
+    End Sub
+
+    Private Sub Cascade_onClicked()
+        RaiseEvent Cascade_Clicked()
+    End Sub
+
+    Private Sub About_onClicked()
+        RaiseEvent About_Clicked()
+    End Sub
+
+    Private Sub NewReleaseChanges_onClicked()
+        RaiseEvent NewReleaseChanges_Clicked()
+    End Sub
+
+    Private Sub Help_onClicked()
+        RaiseEvent Help_Clicked()
+    End Sub
+
+    Private Sub ReleaseNote_onClicked()
+        RaiseEvent ReleaseNote_Clicked()
+    End Sub
+
+    Private Sub TellAFriend_onClicked()
+        RaiseEvent TellAFriend_Clicked()
+    End Sub
+
+    Private Sub Feedback_onClicked()
+        RaiseEvent Feedback_Clicked()
+    End Sub
+
+#End Region
+
+#Region "Useful Links"
+    ''' <summary>
+    ''' A link added by AddUsefullLinks takes focus before its context menu opens, so the Remove
+    ''' entry knows which link it belongs to.
+    ''' </summary>
+    Private Sub LinkButton_GotFocus(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
+        _clickedItem = sender
+    End Sub
+
+    ''' <summary>
+    ''' Removes the link from the menu and hands its address to the host, which keeps the links.
+    ''' </summary>
+    Private Sub mnuRemoveQuickLink_Click(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
+        Dim lobjMI As RibbonApplicationMenuItem = TryCast(_clickedItem, RibbonApplicationMenuItem)
+        If lobjMI Is Nothing Then Return
+        mntUsefulLinks.Items.Remove(lobjMI)
+        _clickedItem = Nothing
+        RaiseEvent RemoveSelectedLink_Clicked(CStr(lobjMI.Tag))
+    End Sub
+#End Region
+
 End Class

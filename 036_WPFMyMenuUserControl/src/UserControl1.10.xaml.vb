@@ -10,78 +10,7 @@ Partial Public Class UserControl1
     Inherits UserControl
 
 
-    Public Sub loadOriginalRibbon()
 
-        ' _ribbonTabs must already exist, since it is only emptied here.
-        _ribbonTabs.Clear()
-        For iCount As Integer = 0 To ribbonOrig.Items.Count - 1
-            Dim rt As RibbonTab = CType(ribbonOrig.Items(iCount), RibbonTab)
-            rt.Visibility = Visibility.Visible
-            For iGroupCount As Integer = 0 To rt.Items.Count - 1
-                Dim rg As RibbonGroup = CType(rt.Items(iGroupCount), RibbonGroup)
-                ' Group contents are removed, not hidden, so the tabs come back visible but with
-                ' empty groups.
-                rg.Items.Clear()
-            Next
-        Next
-
-        'homeRibbonApplicationMenu
-        For iVisCount As Integer = 0 To homeRibbonApplicationMenu.Items.Count - 1
-            ' Entries are handled late-bound as Object so that any type with Visibility and Items
-            ' can be walked. An entry without Items raises a runtime error.
-            Dim rtsc As Object = homeRibbonApplicationMenu.Items(iVisCount)
-            rtsc.Visibility = Visibility.Visible
-            ' Separators are made visible first and then skipped, because they have no Items.
-            If rtsc.GetType() Is GetType(RibbonSeparator) Then
-                Continue For
-            End If
-            For iGroupCount As Integer = 0 To rtsc.Items.count - 1
-                Dim rg As Object = rtsc.items(iGroupCount)
-                rg.Visibility = Visibility.Visible
-                If rg.GetType() Is GetType(RibbonSeparator) Then
-                    Continue For
-                End If
-                For iItemCount As Integer = 0 To rg.Items.Count - 1
-                    Dim rt_Btn As Object = rg.Items(iItemCount)
-                    rt_Btn.Visibility = Visibility.Visible
-                Next
-            Next
-        Next
-    End Sub
-
-    ''' <summary>
-    ''' Mirror of loadOriginalRibbon that collapses every tab and menu level. It also empties the
-    ''' groups and leaves _ribbonTabs untouched.
-    ''' </summary>
-    Public Sub loadLogOutRibbon()
-        For iCount As Integer = 0 To ribbonOrig.Items.Count - 1
-            Dim rt As RibbonTab = CType(ribbonOrig.Items(iCount), RibbonTab)
-            rt.Visibility = Visibility.Collapsed
-            For iGroupCount As Integer = 0 To rt.Items.Count - 1
-                Dim rg As RibbonGroup = CType(rt.Items(iGroupCount), RibbonGroup)
-                rg.Items.Clear()
-            Next
-        Next
-
-        For iVisCount As Integer = 0 To homeRibbonApplicationMenu.Items.Count - 1
-            Dim rtsc As Object = homeRibbonApplicationMenu.Items(iVisCount)
-            rtsc.Visibility = Visibility.Collapsed
-            If rtsc.GetType() Is GetType(RibbonSeparator) Then
-                Continue For
-            End If
-            For iGroupCount As Integer = 0 To rtsc.Items.count - 1
-                Dim rg As Object = rtsc.items(iGroupCount)
-                rg.Visibility = Visibility.Collapsed
-                If rg.GetType() Is GetType(RibbonSeparator) Then
-                    Continue For
-                End If
-                For iItemCount As Integer = 0 To rg.Items.Count - 1
-                    Dim rt_Btn As Object = rg.Items(iItemCount)
-                    rt_Btn.Visibility = Visibility.Collapsed
-                Next
-            Next
-        Next
-    End Sub
 
     ''' <summary>
     ''' The order of these loops fixes the order of names in the file. Every entry must be a
@@ -363,6 +292,53 @@ Partial Public Class UserControl1
                 Next
             End If
         Next
+    End Sub
+
+    ''' <summary>
+    ''' Removes the item last stored in _clickedItem from the quick-link group whose key appears in
+    ''' its Name. The keys are tested in this order and the first match wins, so a name containing
+    ''' two keys is removed only from the earlier group.
+    ''' </summary>
+    Private Sub mnuRemoveQuickLinks(ByVal sender As Object, ByVal e As RoutedEventArgs)
+        Dim lobjMI As Microsoft.Windows.Controls.Ribbon.RibbonMenuItem
+        ' With Option Strict Off this assignment is a runtime conversion. If _clickedItem holds
+        ' something other than a RibbonMenuItem, it throws InvalidCastException before the Nothing
+        ' check is reached.
+        lobjMI = _clickedItem
+        If lobjMI Is Nothing Then Return
+        If lobjMI.Name.Contains(StringTable.StaticMenuLinkKey()) Then
+            rmStaticMenu.Items.Remove(lobjMI)
+        ElseIf lobjMI.Name.Contains(StringTable.PayOutLinkKey()) Then
+            rmQuickLinksChildPayOut.Items.Remove(lobjMI)
+        ElseIf lobjMI.Name.Contains(StringTable.InquiriesLinkKey()) Then
+            rmQuickLinksChildInquiries.Items.Remove(lobjMI)
+        ElseIf lobjMI.Name.Contains(StringTable.FrontOfficeLinkKey()) Then
+            rmQuickLinksChildFrontOffice.Items.Remove(lobjMI)
+        ElseIf lobjMI.Name.Contains(StringTable.RiskManLinkKey()) Then
+            rmQuickLinksChildRiskMan.Items.Remove(lobjMI)
+        ElseIf lobjMI.Name.Contains(StringTable.SecurityLinkKey()) Then
+            rmQuickLinksChildSecurity.Items.Remove(lobjMI)
+        ElseIf lobjMI.Name.Contains(StringTable.MisLinkKey()) Then
+            rmQuickLinksChildMIS.Items.Remove(lobjMI)
+        ElseIf lobjMI.Name.Contains(StringTable.ExeLinkKey()) Then
+            rmQuickLinksChildExe.Items.Remove(lobjMI)
+        ElseIf lobjMI.Name.Contains(StringTable.TraderLinkKey()) Then
+            rmQuickLinksChildTrader.Items.Remove(lobjMI)
+        ElseIf lobjMI.Name.Contains(StringTable.DocumentationLinkKey()) Then
+            rmQuickLinksChildDocumentation.Items.Remove(lobjMI)
+        ElseIf lobjMI.Name.Contains(StringTable.BackOfficeLinkKey()) Then
+            rmQuickLinksChildBackOffice.Items.Remove(lobjMI)
+        ElseIf lobjMI.Name.Contains(StringTable.ReportsLinkKey()) Then
+            rmQuickLinksChildReports.Items.Remove(lobjMI)
+        ElseIf lobjMI.Name.Contains(StringTable.SurveillanceLinkKey()) Then
+            rmQuickLinksChildSurveillance.Items.Remove(lobjMI)
+        End If
+        lobjMI = Nothing
+
+        ' Runs even when no key matched and nothing was removed, so the file is rewritten with the
+        ' menus unchanged.
+        WriteQuickMenusInFile()
+
     End Sub
 
 End Class

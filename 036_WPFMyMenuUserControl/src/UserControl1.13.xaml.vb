@@ -18,66 +18,20 @@ Partial Public Class UserControl1
     Private Sub OnHamburgerChanged(ByVal sender As Object, ByVal e As DependencyPropertyChangedEventArgs)
     End Sub
 
-    ''' <summary>
-    ''' Removes the item last stored in _clickedItem from the quick-link group whose key appears in
-    ''' its Name. The keys are tested in this order and the first match wins, so a name containing
-    ''' two keys is removed only from the earlier group.
-    ''' </summary>
-    Private Sub mnuRemoveQuickLinks(ByVal sender As Object, ByVal e As RoutedEventArgs)
-        Dim lobjMI As Microsoft.Windows.Controls.Ribbon.RibbonMenuItem
-        ' With Option Strict Off this assignment is a runtime conversion. If _clickedItem holds
-        ' something other than a RibbonMenuItem, it throws InvalidCastException before the Nothing
-        ' check is reached.
-        lobjMI = _clickedItem
-        If lobjMI Is Nothing Then Return
-        If lobjMI.Name.Contains(StringTable.StaticMenuLinkKey()) Then
-            rmStaticMenu.Items.Remove(lobjMI)
-        ElseIf lobjMI.Name.Contains(StringTable.PayOutLinkKey()) Then
-            rmQuickLinksChildPayOut.Items.Remove(lobjMI)
-        ElseIf lobjMI.Name.Contains(StringTable.InquiriesLinkKey()) Then
-            rmQuickLinksChildInquiries.Items.Remove(lobjMI)
-        ElseIf lobjMI.Name.Contains(StringTable.FrontOfficeLinkKey()) Then
-            rmQuickLinksChildFrontOffice.Items.Remove(lobjMI)
-        ElseIf lobjMI.Name.Contains(StringTable.RiskManLinkKey()) Then
-            rmQuickLinksChildRiskMan.Items.Remove(lobjMI)
-        ElseIf lobjMI.Name.Contains(StringTable.SecurityLinkKey()) Then
-            rmQuickLinksChildSecurity.Items.Remove(lobjMI)
-        ElseIf lobjMI.Name.Contains(StringTable.MisLinkKey()) Then
-            rmQuickLinksChildMIS.Items.Remove(lobjMI)
-        ElseIf lobjMI.Name.Contains(StringTable.ExeLinkKey()) Then
-            rmQuickLinksChildExe.Items.Remove(lobjMI)
-        ElseIf lobjMI.Name.Contains(StringTable.TraderLinkKey()) Then
-            rmQuickLinksChildTrader.Items.Remove(lobjMI)
-        ElseIf lobjMI.Name.Contains(StringTable.DocumentationLinkKey()) Then
-            rmQuickLinksChildDocumentation.Items.Remove(lobjMI)
-        ElseIf lobjMI.Name.Contains(StringTable.BackOfficeLinkKey()) Then
-            rmQuickLinksChildBackOffice.Items.Remove(lobjMI)
-        ElseIf lobjMI.Name.Contains(StringTable.ReportsLinkKey()) Then
-            rmQuickLinksChildReports.Items.Remove(lobjMI)
-        ElseIf lobjMI.Name.Contains(StringTable.SurveillanceLinkKey()) Then
-            rmQuickLinksChildSurveillance.Items.Remove(lobjMI)
-        End If
-        lobjMI = Nothing
-
-        ' Runs even when no key matched and nothing was removed, so the file is rewritten with the
-        ' menus unchanged.
-        WriteQuickMenusInFile()
-
-    End Sub
 
     ''' <summary>
-    ''' Adds a link entry to rmQuickLinks, with the URL kept in Tag for the click handler. Each link
+    ''' Adds a link entry to mntUsefulLinks, with the URL kept in Tag for the click handler. Each link
     ''' gets its own context menu holding a remove entry. Names are not checked, so adding the same
     ''' link twice gives two entries.
     ''' </summary>
     Public Sub AddUsefullLinks(ByVal pstrLinkName As String, ByVal pstrLinkUrl As String)
 
-        Dim lobjMI As New Microsoft.Windows.Controls.Ribbon.RibbonApplicationMenuItem
+        Dim lobjMI As New RibbonApplicationMenuItem
         lobjMI.Header = pstrLinkName
         lobjMI.IsCheckable = True
         lobjMI.Tag = pstrLinkUrl
-        Dim lobjCtxMnu As New Microsoft.Windows.Controls.Ribbon.RibbonContextMenu
-        Dim lobjMU As New Microsoft.Windows.Controls.Ribbon.RibbonMenuItem
+        Dim lobjCtxMnu As New RibbonContextMenu
+        Dim lobjMU As New RibbonMenuItem
         lobjMU.Name = StringTable.RemoveLinkMenuName()
         lobjMU.Header = StringTable.RemoveLinkMenuHeader()
         AddHandler lobjMU.Click, AddressOf mnuRemoveQuickLink_Click
@@ -87,7 +41,7 @@ Partial Public Class UserControl1
 
         AddHandler lobjMI.GotFocus, AddressOf LinkButton_GotFocus
 
-        rmQuickLinks.Items.Add(lobjMI)
+        mntUsefulLinks.Items.Add(lobjMI)
 
     End Sub
 
@@ -98,13 +52,13 @@ Partial Public Class UserControl1
         ' only in case count as different windows.
         If _menuItems.Contains(pstrWindowName) Then Exit Sub
         _menuItems.Add(pstrWindowName)
-        Dim lobjRibMenuItem As New Microsoft.Windows.Controls.Ribbon.RibbonApplicationMenuItem
+        Dim lobjRibMenuItem As New RibbonApplicationMenuItem
         lobjRibMenuItem.Header = pstrHeader
         lobjRibMenuItem.Name = pstrWindowName
         lobjRibMenuItem.IsCheckable = True
         lobjRibMenuItem.Tag = pstrWindowName
         lobjRibMenuItem.ContextMenu = Nothing
-        AddHandler lobjRibMenuItem.Click, AddressOf mnuOpenWindows_onClicked
+        AddHandler lobjRibMenuItem.Click, AddressOf WindowActivateButton_onClicked
 
     End Sub
 
@@ -116,7 +70,7 @@ Partial Public Class UserControl1
     ''' </summary>
     Public Sub setwidth(ByVal pintWidth As Integer)
 
-        Me.ribbon.Width = pintWidth + 80
+        Me.MyRibbon.Width = pintWidth + 80
         Me.wr_gallery.Width = pintWidth + 80
         ' A pintWidth smaller than 70 plus four button widths gives a negative Width, which WPF
         ' rejects with an exception.
@@ -132,10 +86,10 @@ Partial Public Class UserControl1
         ' FindResource throws if the key is missing. TryCast yields Nothing when the resource is
         ' not a Style, which clears the ribbon style.
         Dim lobjStyle = TryCast(Me.FindResource(StringTable.BlueRibbonStyleKey()), Style)
-        Me.ribbon.Style = lobjStyle
+        Me.MyRibbon.Style = lobjStyle
 
         Dim styleApp = TryCast(Me.FindResource(StringTable.BlueAppMenuStyleKey()), Style)
-        Me.rounctrl.Style = styleApp
+        Me.rAppMenu.Style = styleApp
 
         Me.ApplyTheme.Foreground = New Media.SolidColorBrush(Media.Colors.White)
         RaiseEvent ApplyTheme_Clicked(StringTable.BlueThemeName())
@@ -146,10 +100,10 @@ Partial Public Class UserControl1
     Private Sub Black_Chk()
 
         Dim lobjStyle = TryCast(Me.FindResource(StringTable.BlackRibbonStyleKey()), Style)
-        Me.ribbon.Style = lobjStyle
+        Me.MyRibbon.Style = lobjStyle
 
         Dim styleApp = TryCast(Me.FindResource(StringTable.BlackAppMenuStyleKey()), Style)
-        Me.rounctrl.Style = styleApp
+        Me.rAppMenu.Style = styleApp
 
         Me.ApplyTheme.Foreground = New Media.SolidColorBrush(Media.Colors.White)
         RaiseEvent ApplyTheme_Clicked(StringTable.BlackThemeName())
@@ -160,18 +114,18 @@ Partial Public Class UserControl1
 
 
         Dim lobjStyle = TryCast(Me.FindResource(StringTable.SilverRibbonStyleKey()), Style)
-        Me.ribbon.Style = lobjStyle
+        Me.MyRibbon.Style = lobjStyle
 
         Dim styleApp = TryCast(Me.FindResource(StringTable.SilverAppMenuStyleKey()), Style)
-        Me.rounctrl.Style = styleApp
+        Me.rAppMenu.Style = styleApp
 
         Me.ApplyTheme.Foreground = New Media.SolidColorBrush(Media.Colors.White)
         RaiseEvent ApplyTheme_Clicked(StringTable.SilverThemeName())
 
     End Sub
     Private Sub DefaultBtn_Click()
-        Me.ribbon.Style = Nothing
-        Me.rounctrl.Style = Nothing
+        Me.MyRibbon.Style = Nothing
+        Me.rAppMenu.Style = Nothing
         Me.ApplyTheme.Foreground = New Media.SolidColorBrush(Media.Colors.Black)
         RaiseEvent ApplyTheme_Clicked(StringTable.DefaultThemeName())
     End Sub
@@ -191,33 +145,33 @@ Partial Public Class UserControl1
             If pstrTheme.ToUpper = StringTable.BlueThemeName() Then
 
                 lobjStyle = TryCast(Me.FindResource(StringTable.BlueRibbonStyleKey()), Style)
-                Me.ribbon.Style = lobjStyle
+                Me.MyRibbon.Style = lobjStyle
 
                 styleApp = TryCast(Me.FindResource(StringTable.BlueAppMenuStyleKey()), Style)
-                Me.rounctrl.Style = styleApp
+                Me.rAppMenu.Style = styleApp
 
                 Me.ApplyTheme.Foreground = New Media.SolidColorBrush(Media.Colors.White)
             ElseIf pstrTheme.ToUpper = StringTable.SilverThemeName() Then
 
                 lobjStyle = TryCast(Me.FindResource(StringTable.SilverRibbonStyleKey()), Style)
-                Me.ribbon.Style = lobjStyle
+                Me.MyRibbon.Style = lobjStyle
 
                 styleApp = TryCast(Me.FindResource(StringTable.SilverAppMenuStyleKey()), Style)
-                Me.rounctrl.Style = styleApp
+                Me.rAppMenu.Style = styleApp
 
                 Me.ApplyTheme.Foreground = New Media.SolidColorBrush(Media.Colors.White)
             ElseIf pstrTheme.ToUpper = StringTable.BlackThemeName() Then
 
                 lobjStyle = TryCast(Me.FindResource(StringTable.BlackRibbonStyleKey()), Style)
-                Me.ribbon.Style = lobjStyle
+                Me.MyRibbon.Style = lobjStyle
 
                 styleApp = TryCast(Me.FindResource(StringTable.BlackAppMenuStyleKey()), Style)
-                Me.rounctrl.Style = styleApp
+                Me.rAppMenu.Style = styleApp
 
                 Me.ApplyTheme.Foreground = New Media.SolidColorBrush(Media.Colors.White)
             Else
-                Me.ribbon.Style = Nothing
-                Me.rounctrl.Style = Nothing
+                Me.MyRibbon.Style = Nothing
+                Me.rAppMenu.Style = Nothing
                 Me.ApplyTheme.Foreground = New Media.SolidColorBrush(Media.Colors.Black)
 
             End If
@@ -226,9 +180,9 @@ Partial Public Class UserControl1
 
     Public Sub EnableDisableTouchline(ByVal lblUsingLocalMW As Boolean)
         If lblUsingLocalMW = True Then
-            Me.rmMainMenuTouchline.Visibility = Windows.Visibility.Visible
+            Me.mntFileDownloadTouchLineScripts.Visibility = Windows.Visibility.Visible
         Else
-            Me.rmMainMenuTouchline.Visibility = Windows.Visibility.Collapsed
+            Me.mntFileDownloadTouchLineScripts.Visibility = Windows.Visibility.Collapsed
         End If
     End Sub
 
@@ -237,17 +191,17 @@ Partial Public Class UserControl1
     ''' </summary>
     Public Sub EnableDisableInstitutionalTrades(ByVal gstrExchLimitMemType As String)
         If (gstrExchLimitMemType.Trim().ToUpper() = StringTable.MemberTypeCorporate() OrElse gstrExchLimitMemType.Trim().ToUpper() = StringTable.MemberTypeMember()) Then
-            Me.rmMainMenuInstitutionalTrades.Visibility = Windows.Visibility.Visible
+            Me.mntViewInstitutionalTrades.Visibility = Windows.Visibility.Visible
         Else
-            Me.rmMainMenuInstitutionalTrades.Visibility = Windows.Visibility.Collapsed
+            Me.mntViewInstitutionalTrades.Visibility = Windows.Visibility.Collapsed
         End If
     End Sub
 
     Public Sub EnableDisableZALRORO(ByVal gblnZALROROAll As Boolean, ByVal gblnZALROROSelf As Boolean)
         If gblnZALROROAll = True OrElse gblnZALROROSelf = True Then
-            Me.rmMainMenuZALRORO.Visibility = Windows.Visibility.Visible
+            Me.mntViewZALROROSummary.Visibility = Windows.Visibility.Visible
         Else
-            Me.rmMainMenuZALRORO.Visibility = Windows.Visibility.Collapsed
+            Me.mntViewZALROROSummary.Visibility = Windows.Visibility.Collapsed
         End If
     End Sub
 
@@ -262,11 +216,11 @@ Partial Public Class UserControl1
     Public Sub EnableDisableAdmin(ByVal isVisible As Boolean)
 
         If isVisible Then
-            Me.rmMainMenuPROSET.Visibility = Windows.Visibility.Visible
-            Me.rmPROSET.Visibility = Windows.Visibility.Visible
+            Me.mntAdmin.Visibility = Windows.Visibility.Visible
+            Me.tabAdmin.Visibility = Windows.Visibility.Visible
         Else
-            Me.rmMainMenuPROSET.Visibility = Windows.Visibility.Collapsed
-            Me.rmPROSET.Visibility = Windows.Visibility.Collapsed
+            Me.mntAdmin.Visibility = Windows.Visibility.Collapsed
+            Me.tabAdmin.Visibility = Windows.Visibility.Collapsed
         End If
 
 
@@ -276,9 +230,9 @@ Partial Public Class UserControl1
     Public Sub EnableDisableSLBNEWTRADEDWD(ByVal isVisible As Boolean)
 
         If isVisible Then
-            Me.rmMainMenuSLBNETTRADEDWD.Visibility = Windows.Visibility.Visible
+            Me.mntViewNEWTRADEDWD.Visibility = Windows.Visibility.Visible
         Else
-            Me.rmMainMenuSLBNETTRADEDWD.Visibility = Windows.Visibility.Collapsed
+            Me.mntViewNEWTRADEDWD.Visibility = Windows.Visibility.Collapsed
         End If
 
 
@@ -287,11 +241,11 @@ Partial Public Class UserControl1
     Public Sub EnableDisableEmployee(ByVal isVisible As Boolean)
 
         If isVisible Then
-            Me.rmMainMenuEmployee.Visibility = Windows.Visibility.Visible
-            Me.rmEmployee.Visibility = Windows.Visibility.Visible
+            Me.mntEmployee.Visibility = Windows.Visibility.Visible
+            Me.tabEmployee.Visibility = Windows.Visibility.Visible
         Else
-            Me.rmMainMenuEmployee.Visibility = Windows.Visibility.Collapsed
-            Me.rmEmployee.Visibility = Windows.Visibility.Collapsed
+            Me.mntEmployee.Visibility = Windows.Visibility.Collapsed
+            Me.tabEmployee.Visibility = Windows.Visibility.Collapsed
         End If
 
     End Sub
@@ -391,11 +345,11 @@ Partial Public Class UserControl1
         End If
 
         If gblnRolesAndActions = True Then
-            Me.rmMainMenuRolesAndActions.Visibility = Windows.Visibility.Visible
+            Me.mntAdminRolesAndActions.Visibility = Windows.Visibility.Visible
             Me.rmRolesAndActions.Visibility = Windows.Visibility.Visible
         Else
             If UtilityLoginDetails.GETInstance.UserType <> Constants.UserBean.USER_TYPE_ADMINISTRATOR Then
-                Me.rmMainMenuRolesAndActions.Visibility = Windows.Visibility.Collapsed
+                Me.mntAdminRolesAndActions.Visibility = Windows.Visibility.Collapsed
                 Me.rmRolesAndActions.Visibility = Windows.Visibility.Collapsed
             End If
 
@@ -404,7 +358,7 @@ Partial Public Class UserControl1
     End Sub
 
     ''' <summary>
-    ''' Shows rmMTMBlockedUsers only for a non-member with sub-users when the exchange-limit feature
+    ''' Shows mntViewMTMUser only for a non-member with sub-users when the exchange-limit feature
     ''' is on, then lets the role checks below adjust PROSET.
     ''' </summary>
     Public Sub ShowHideMTMBlockedUsers(ByVal pblnHasSubUsers As Boolean, ByVal gblnIS_USE As Boolean, ByVal gstrExchLimitMemType As String, ByVal gobjUtilityLoginDetails As UtilityLoginDetails, ByVal gstrExchLimitTrdCd As String)
@@ -416,44 +370,44 @@ Partial Public Class UserControl1
                 ' With sub-users, PROSET is also shown here, before the role checks below can hide
                 ' it again for employees.
                 If pblnHasSubUsers Then
-                    Me.rmMainMenuPROSET.Visibility = Windows.Visibility.Visible
-                    Me.rmPROSET.Visibility = Windows.Visibility.Visible
-                    Me.rmMTMBlockedUsers.Visibility = Windows.Visibility.Visible
+                    Me.mntAdmin.Visibility = Windows.Visibility.Visible
+                    Me.tabAdmin.Visibility = Windows.Visibility.Visible
+                    Me.mntViewMTMUser.Visibility = Windows.Visibility.Visible
                 Else
-                    Me.rmMTMBlockedUsers.Visibility = Windows.Visibility.Collapsed
+                    Me.mntViewMTMUser.Visibility = Windows.Visibility.Collapsed
                 End If
             Else
-                Me.rmMTMBlockedUsers.Visibility = Windows.Visibility.Collapsed
+                Me.mntViewMTMUser.Visibility = Windows.Visibility.Collapsed
             End If
 
         Else
-            Me.rmMTMBlockedUsers.Visibility = Windows.Visibility.Collapsed
+            Me.mntViewMTMUser.Visibility = Windows.Visibility.Collapsed
 
         End If
 
         ' The login id is compared with member type and trader code joined together, e.g. "AB" &
         ' "01" gives "AB01". Administrators and that exact id get PROSET shown.
         If gobjUtilityLoginDetails.UserType = Constants.UserBean.USER_TYPE_ADMINISTRATOR OrElse gobjUtilityLoginDetails.UserLoginId = gstrExchLimitMemType & gstrExchLimitTrdCd Then
-            Me.rmMainMenuPROSET.Visibility = Windows.Visibility.Visible
-            Me.rmPROSET.Visibility = Windows.Visibility.Visible
+            Me.mntAdmin.Visibility = Windows.Visibility.Visible
+            Me.tabAdmin.Visibility = Windows.Visibility.Visible
 
         Else
             ' Users who are neither administrators nor employees, and whose id does not match,
             ' keep whatever PROSET visibility they already had.
             If gobjUtilityLoginDetails.UserType = Constants.UserBean.USER_TYPE_EMPLOYEE Then
-                Me.rmMainMenuPROSET.Visibility = Windows.Visibility.Collapsed
-                Me.rmPROSET.Visibility = Windows.Visibility.Collapsed
+                Me.mntAdmin.Visibility = Windows.Visibility.Collapsed
+                Me.tabAdmin.Visibility = Windows.Visibility.Collapsed
             End If
 
         End If
 
         'If a client logs in as MTM admin, he should be able to see his 'Trader' menu
         If (gobjUtilityLoginDetails.MTMAdmin = StringTable.MtmAdminVisibleValue()) Then
-            ' This check runs last, so it alone decides rmMTMBlockedUsers. The branches above only
+            ' This check runs last, so it alone decides mntViewMTMUser. The branches above only
             ' leave their PROSET changes in effect.
-            Me.rmMTMBlockedUsers.Visibility = Windows.Visibility.Visible
+            Me.mntViewMTMUser.Visibility = Windows.Visibility.Visible
         Else
-            Me.rmMTMBlockedUsers.Visibility = Windows.Visibility.Collapsed
+            Me.mntViewMTMUser.Visibility = Windows.Visibility.Collapsed
 
         End If
 
@@ -474,27 +428,27 @@ Partial Public Class UserControl1
                 lstrStatic = gstrExchLimitMemType & gstrExchLimitTrdCd
 
                 If pblnShowExchLimit = False Then
-                    Me.rmExchLimit.Visibility = Windows.Visibility.Collapsed
+                    Me.mntAdminExchangeLimit.Visibility = Windows.Visibility.Collapsed
                 Else
                     ' Members get every PROSET child hidden except profile management, plus the
                     ' member header on the exchange-limit menu.
                     If VB.UCase(gstrExchLimitMemType) = StringTable.MemberTypeMember() Then
                         Dim lintcount As Integer
 
-                        For lintcount = 0 To Me.rmMainMenuPROSET.Items.Count - 1
+                        For lintcount = 0 To Me.mntAdmin.Items.Count - 1
                             ' Sets the property named by StringTable.MenuItemStateProperty on
                             ' every PROSET child through late binding. A child without that
                             ' property throws MissingMemberException. The loop must run before the
-                            ' next line so that rmManageProfiles ends up visible among the hidden
+                            ' next line so that mntAdminProfiles ends up visible among the hidden
                             ' children.
-                            CallByName(Me.rmMainMenuPROSET.Items(lintcount), StringTable.MenuItemStateProperty(), CallType.Let, Windows.Visibility.Collapsed)
+                            CallByName(Me.mntAdmin.Items(lintcount), StringTable.MenuItemStateProperty(), CallType.Let, Windows.Visibility.Collapsed)
                         Next
 
-                        Me.rmManageProfiles.Visibility = Windows.Visibility.Visible
-                        Me.rmMainMenuPROSET.Visibility = Windows.Visibility.Visible
-                        Me.rmPROSET.Visibility = Windows.Visibility.Visible
-                        Me.rmExchLimit.Visibility = Windows.Visibility.Visible
-                        Me.rmExchLimit.Header = StringTable.ExchLimitHeaderMember()
+                        Me.mntAdminProfiles.Visibility = Windows.Visibility.Visible
+                        Me.mntAdmin.Visibility = Windows.Visibility.Visible
+                        Me.tabAdmin.Visibility = Windows.Visibility.Visible
+                        Me.mntAdminExchangeLimit.Visibility = Windows.Visibility.Visible
+                        Me.mntAdminExchangeLimit.Header = StringTable.ExchLimitHeaderMember()
                         Me.rmExchLimitExchPos.Visibility = Windows.Visibility.Visible
                     Else
                         ' gstrExchLimitMemType.Length condition is added
@@ -504,13 +458,13 @@ Partial Public Class UserControl1
                             ' Corporate members need a login id equal, ignoring case, to member
                             ' type plus trader code.
                             If (VB.UCase(gstrExchLimitMemType) = StringTable.MemberTypeCorporate()) AndAlso (VB.UCase(pobjUtilityLoginDetails.UserLoginId) = VB.UCase(lstrStatic)) Then
-                                Me.rmMainMenuPROSET.Visibility = Windows.Visibility.Visible
-                                Me.rmPROSET.Visibility = Windows.Visibility.Visible
-                                Me.rmExchLimit.Visibility = Windows.Visibility.Visible
-                                Me.rmExchLimit.Header = StringTable.ExchLimitHeaderCorporate()
+                                Me.mntAdmin.Visibility = Windows.Visibility.Visible
+                                Me.tabAdmin.Visibility = Windows.Visibility.Visible
+                                Me.mntAdminExchangeLimit.Visibility = Windows.Visibility.Visible
+                                Me.mntAdminExchangeLimit.Header = StringTable.ExchLimitHeaderCorporate()
                                 Me.rmExchLimitExchPos.Visibility = Windows.Visibility.Visible
                             Else
-                                Me.rmExchLimit.Visibility = Windows.Visibility.Collapsed
+                                Me.mntAdminExchangeLimit.Visibility = Windows.Visibility.Collapsed
                                 Me.rmExchLimitExchPos.Visibility = Windows.Visibility.Collapsed
                             End If
 
@@ -530,15 +484,15 @@ Partial Public Class UserControl1
         ' Focus() on an element that is not focusable returns False, so Focusable is set before
         ' each Focus call. This sequence runs on every call, whatever the flags are.
         Me.Focus()
-        ribbon.Focus()
-        rmStaticMenu.Focusable = True
-        rmStaticMenu.Focus()
+        MyRibbon.Focus()
+        mntUsefulLinks.Focusable = True
+        mntUsefulLinks.Focus()
 
         Me.Focusable = True
         ''to fix the context menu focus when shown due to rightclick
-        If rmStaticMenu.Items.Count > 0 Then
+        If mntUsefulLinks.Items.Count > 0 Then
             ' Throws InvalidCastException if the first static menu item is not a Control.
-            CType(rmStaticMenu.Items(0), Control).Focus()
+            CType(mntUsefulLinks.Items(0), Control).Focus()
         End If
     End Sub
 
@@ -553,7 +507,7 @@ Partial Public Class UserControl1
             lstrStatic = gstrExchLimitMemType & gstrExchLimitTrdCd
 
             If pblnIS_USE = False Then
-                Me.rmExchReports.Visibility = Windows.Visibility.Collapsed
+                Me.mntAdminExchangeReports.Visibility = Windows.Visibility.Collapsed
 
                 '' gstrExchLimitMemType.Length condition is added
                 If ((VB.UCase(gstrExchLimitMemType) = StringTable.MemberTypeTrader()) OrElse (gstrExchLimitMemType.Length = 0)) AndAlso (pobjUtilityLoginDetails.UserLoginId = gstrExchLimitTrdCd) Then
@@ -562,40 +516,40 @@ Partial Public Class UserControl1
 
                     If VB.UCase(gstrExchLimitMemType) = StringTable.MemberTypeMember() Then
                         Dim lintCount As Integer
-                        For lintCount = 0 To Me.rmMainMenuPROSET.Items.Count - 1
-                            CallByName(Me.rmMainMenuPROSET.Items(lintCount), StringTable.MenuItemStateProperty(), CallType.Let, False)
+                        For lintCount = 0 To Me.mntAdmin.Items.Count - 1
+                            CallByName(Me.mntAdmin.Items(lintCount), StringTable.MenuItemStateProperty(), CallType.Let, False)
                         Next
-                        Me.rmManageProfiles.Visibility = Windows.Visibility.Visible
+                        Me.mntAdminProfiles.Visibility = Windows.Visibility.Visible
                     End If
 
-                    Me.rmMainMenuPROSET.Visibility = Windows.Visibility.Visible
-                    Me.rmPROSET.Visibility = Windows.Visibility.Visible
+                    Me.mntAdmin.Visibility = Windows.Visibility.Visible
+                    Me.tabAdmin.Visibility = Windows.Visibility.Visible
 
                     Me.rmExchLimitExchPos.Visibility = Windows.Visibility.Visible
-                    Me.rmExchReports.Visibility = Windows.Visibility.Visible
+                    Me.mntAdminExchangeReports.Visibility = Windows.Visibility.Visible
                 Else
                     Me.rmExchLimitExchPos.Visibility = Windows.Visibility.Collapsed
                 End If
             Else
                 Me.rmExchLimitExchPos.Visibility = Windows.Visibility.Visible
-                rmExchReports.Visibility = Windows.Visibility.Collapsed
+                mntAdminExchangeReports.Visibility = Windows.Visibility.Collapsed
             End If
         End If
     End Sub
 
     Public Sub EnableDisableReconnect(ByVal pblnIsEnable As Boolean)
         If pblnIsEnable = True Then
-            rmbtnReconnect.IsEnabled = True
+            btnreconnectQ.IsEnabled = True
         Else
-            rmbtnReconnect.IsEnabled = False
+            btnreconnectQ.IsEnabled = False
         End If
     End Sub
 
     Public Sub ShowHideMultilegOrder(ByVal pblnIsShow As Boolean)
         If pblnIsShow = True Then
-            Me.rmMainMenuMultipleLegOrder.Visibility = Windows.Visibility.Visible
+            Me.mntOrderEntryMultiLegOrder.Visibility = Windows.Visibility.Visible
         Else
-            Me.rmMainMenuMultipleLegOrder.Visibility = Windows.Visibility.Collapsed
+            Me.mntOrderEntryMultiLegOrder.Visibility = Windows.Visibility.Collapsed
         End If
     End Sub
 

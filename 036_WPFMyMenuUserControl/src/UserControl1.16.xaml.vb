@@ -1,6 +1,41 @@
 Partial Public Class UserControl1
     Inherits System.Windows.Controls.UserControl
 
+    Friend WithEvents _mainRibbon As Microsoft.Windows.Controls.Ribbon.Ribbon
+    Friend WithEvents _quickAccessToolBar As Microsoft.Windows.Controls.Ribbon.RibbonQuickAccessToolBar
+    Friend WithEvents _headerLabel As System.Windows.Controls.Label
+    Friend WithEvents _logoutQuickButton As Microsoft.Windows.Controls.Ribbon.RibbonButton
+    Friend WithEvents _hideMenuButton As Microsoft.Windows.Controls.Ribbon.RibbonButton
+    Friend WithEvents _disconnectButton As Microsoft.Windows.Controls.Ribbon.RibbonButton
+    Friend WithEvents _reconnectQuickButton As Microsoft.Windows.Controls.Ribbon.RibbonButton
+    Friend WithEvents _lockQuickButton As Microsoft.Windows.Controls.Ribbon.RibbonButton
+    Friend WithEvents _applicationMenu As Microsoft.Windows.Controls.Ribbon.RibbonApplicationMenu
+    Friend WithEvents _fileSplitMenuItem As Microsoft.Windows.Controls.Ribbon.RibbonApplicationSplitMenuItem
+    Friend WithEvents _fileLogoutMenuItem As Microsoft.Windows.Controls.Ribbon.RibbonApplicationMenuItem
+    Friend WithEvents _fileReconnectMenuItem As Microsoft.Windows.Controls.Ribbon.RibbonApplicationMenuItem
+    Friend WithEvents _fileLockMenuItem As Microsoft.Windows.Controls.Ribbon.RibbonApplicationMenuItem
+    Friend WithEvents _fileChangePasswordMenuItem As Microsoft.Windows.Controls.Ribbon.RibbonApplicationMenuItem
+    Friend WithEvents _fileDownloadMastersMenuItem As Microsoft.Windows.Controls.Ribbon.RibbonApplicationMenuItem
+    Friend WithEvents _fileDownloadClientMasterMenuItem As Microsoft.Windows.Controls.Ribbon.RibbonApplicationMenuItem
+    Friend WithEvents _fileSyncToServerMenuItem As Microsoft.Windows.Controls.Ribbon.RibbonApplicationMenuItem
+    Friend WithEvents _fileMessageLogMenuItem As Microsoft.Windows.Controls.Ribbon.RibbonApplicationMenuItem
+    Friend WithEvents _fileFreezeMenuItem As Microsoft.Windows.Controls.Ribbon.RibbonApplicationMenuItem
+    Friend WithEvents _fileExitMenuItem As Microsoft.Windows.Controls.Ribbon.RibbonApplicationMenuItem
+    Friend WithEvents _fileMyHomepageMenuItem As Microsoft.Windows.Controls.Ribbon.RibbonApplicationMenuItem
+    Friend WithEvents _fileMultipleMarketWatchMenuItem As Microsoft.Windows.Controls.Ribbon.RibbonApplicationMenuItem
+    Friend WithEvents _fileDownloadTouchLineScriptsMenuItem As Microsoft.Windows.Controls.Ribbon.RibbonApplicationMenuItem
+    Friend WithEvents _marketEyeSplitMenuItem As Microsoft.Windows.Controls.Ribbon.RibbonApplicationSplitMenuItem
+    Friend WithEvents _marketEyeMarketWatchMenuItem As Microsoft.Windows.Controls.Ribbon.RibbonApplicationMenuItem
+    Friend WithEvents _marketEyeMarketWatchProMenuItem As Microsoft.Windows.Controls.Ribbon.RibbonApplicationMenuItem
+    Friend WithEvents _marketEyeMarketWatchFormulaMenuItem As Microsoft.Windows.Controls.Ribbon.RibbonApplicationMenuItem
+    Friend WithEvents _marketEyeActionWatchMenuItem As Microsoft.Windows.Controls.Ribbon.RibbonApplicationMenuItem
+    Friend WithEvents _marketEyeAuctionDetailsSplitMenuItem As Microsoft.Windows.Controls.Ribbon.RibbonApplicationSplitMenuItem
+    Friend WithEvents _marketEyeZalvitroAuctionMenuItem As Microsoft.Windows.Controls.Ribbon.RibbonApplicationMenuItem
+    Friend WithEvents _marketEyeZalvitroEgrAuctionMenuItem As Microsoft.Windows.Controls.Ribbon.RibbonApplicationMenuItem
+    Friend WithEvents _marketEyeNseAuctionMenuItem As Microsoft.Windows.Controls.Ribbon.RibbonApplicationMenuItem
+    Friend WithEvents _marketEyeAuctionMbpMenuItem As Microsoft.Windows.Controls.Ribbon.RibbonApplicationMenuItem
+    Friend WithEvents _zalvitroEgrAuctionMbpMenuItem As Microsoft.Windows.Controls.Ribbon.RibbonApplicationMenuItem
+    Friend WithEvents _marketEyeMarketDepthMenuItem As Microsoft.Windows.Controls.Ribbon.RibbonApplicationMenuItem
     Friend WithEvents _marketEyeCombinedMarketDepthMenuItem As Microsoft.Windows.Controls.Ribbon.RibbonApplicationMenuItem
     Friend WithEvents _marketEyeChartsMenuItem As Microsoft.Windows.Controls.Ribbon.RibbonApplicationMenuItem
     Friend WithEvents _marketEyeIndicesBoardMenuItem As Microsoft.Windows.Controls.Ribbon.RibbonApplicationMenuItem

@@ -168,5 +168,10 @@ namespace Constants
         public static string URL_VIEW_ROLE_ACTION = "VIEW_ROLE_ACTION";
         public static string URL_VIEW_USER_ACTION = "VIEW_USER_ACTION";
         public static string URL_VIEW_USER_ROLE = "VIEW_USER_ROLE";
+
+        /// <summary>
+        /// Names, codes and texts that the screens read from this class.
+        /// </summary>
+        public static string PARAMPROFILEID = "profileid";
     }
 }

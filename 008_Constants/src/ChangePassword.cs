@@ -9,13 +9,18 @@ namespace Constants
     {
         public ChangePassword() { }
 
-        public static String SERVLET_NAME_PASSWORD = ContantsStrings.SERVLET_NAME_PASSWORD;
-        public static String SERVLET_NAME_TRANS_PASSWORD = ContantsStrings.SERVLET_NAME_TRANS_PASSWORD;
-        public static String SERVLET_NAME_CHG_PASSWORD = ContantsStrings.SERVLET_NAME_CHG_PASSWORD;
-        public static String OLD_PASSWORD = ContantsStrings.OLD_PASSWORD;
-        public static String NEW_PASSWORD = ContantsStrings.NEW_PASSWORD;
-        public static String CONFIRM_PASSWORD = ContantsStrings.CONFIRM_PASSWORD;
-        public static String USERFLAG = ContantsStrings.USERFLAG;
-        public static String securityFlag = "securityFlag";
+        public static string SERVLET_NAME_PASSWORD = ContantsStrings.SERVLET_NAME_PASSWORD;
+        public static string SERVLET_NAME_TRANS_PASSWORD = ContantsStrings.SERVLET_NAME_TRANS_PASSWORD;
+        public static string SERVLET_NAME_CHG_PASSWORD = ContantsStrings.SERVLET_NAME_CHG_PASSWORD;
+        public static string OLD_PASSWORD = ContantsStrings.OLD_PASSWORD;
+        public static string NEW_PASSWORD = ContantsStrings.NEW_PASSWORD;
+        public static string CONFIRM_PASSWORD = ContantsStrings.CONFIRM_PASSWORD;
+        public static string USERFLAG = ContantsStrings.USERFLAG;
+        public static string securityFlag = "securityFlag";
+
+        /// <summary>
+        /// Names, codes and texts that the screens read from this class.
+        /// </summary>
+        public static string MEMBER = "MEMBER";
     }
 }

@@ -278,5 +278,10 @@ namespace Constants
         /// </summary>
         public static String URL_LIST_INDICES_BY_QUARTER = WEBAPPPATH + "/listIndicesByQuarter";
         public static String URL_LIST_INDICES = WEBAPPPATH + "/listIndices";
+
+        /// <summary>
+        /// Names, codes and texts that the screens read from this class.
+        /// </summary>
+        public static String PARAMMARKETID = "marketid";
     }
 }

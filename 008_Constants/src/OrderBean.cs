@@ -363,5 +363,26 @@ namespace Constants
         public static string f_CreatedByLoginId = a.b.뫼묱();
         public static string f_LastUpdatedByLoginId = a.b.뫼뭱();
         public static string f_SpreadToken = a.b.묹묅();
+
+        /// <summary>
+        /// Names, codes and texts that the screens read from this class.
+        /// </summary>
+        public static String ODno = "ODno";
+        public static String RefNo = "RefNo";
+        public static String SignId = "SignId";
+        public static String TEMPAGGREGATE = "TEMPAGGREGATE";
+        public static String f_BasketName = "BasketName";
+        public static String f_BasketRefNo = "BasketRefNo";
+        public static String f_Delivery = "Delivery";
+        public static String f_ExcelFlag = "ExcelFlag";
+        public static String f_Field9 = "Field9";
+        public static String f_FieldDelimiter = "FieldDelimiter";
+        public static String f_InstrumentTypeParameterName = "InstrumentTypeParameterName";
+        public static String f_KeyValue = "KeyValue";
+        public static String f_ParticipantType_1 = "ParticipantType_1";
+        public static String f_ParticipantType_V = "ParticipantType_V";
+        public static String f_Reason_Append = "Reason_Append";
+        public static String f_Units = "Units";
+        public static String f_WorkingFlag = "WorkingFlag";
     }
 }

@@ -37,5 +37,10 @@ namespace Constants
 		/// There are 15 f_ keys above, and this count must match them.
 		/// </summary>
 		public static int NUMBER_OF_SCREEN_PARAMETERS = 15;
-	}
+
+        /// <summary>
+        /// Names, codes and texts that the screens read from this class.
+        /// </summary>
+        public static string FLAG_DELETE = "D";
+    }
 }

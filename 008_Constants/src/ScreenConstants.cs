@@ -141,5 +141,12 @@ namespace Constants
 		/// </summary>
 		public static string SCREEN_LIST_RiskPreferences = "ListRiskPreferencesScreen";
 		public static string SCREEN_LIST_NETPOSITION_CONSOLIDATED = "ListNetPositionConsolidatedScreen";
-	}
+
+        /// <summary>
+        /// Names, codes and texts that the screens read from this class.
+        /// </summary>
+        public static String SCREEN_OPTION_KEY = "SCREEN_OPTION_KEY";
+        public static String SCREEN_SNAPQUOTE = "SCREEN_SNAPQUOTE";
+        public static String SCREEN_UnsentOrder = "SCREEN_UnsentOrder";
+    }
 }

@@ -64,5 +64,55 @@ namespace Constants
 		/// keys in this class.
 		/// </summary>
 		public const int NUMBER_OF_SEARCH_PARAMETERS = 24;
-	}
+
+        /// <summary>
+        /// Names, codes and texts that the screens read from this class.
+        /// </summary>
+        public static string ADDITIONALDATAFLAG = "Y";
+        public static string BANK_TRANSACTION = "BANK_TRANSACTION";
+        public static string BANK_TRANSACTION_FILE_FOLDER = "BANK_TRANSACTION_FILE_FOLDER";
+        public static string CMTYP_SC = "CMTYP_SC";
+        public static string COLUMNNAME_BRANCHID = "COLUMNNAME_BRANCHID";
+        public static string CONSTAND = " AND ";
+        public static string CONSTCLOSE = ")";
+        public static string CONSTCOMMA = ",";
+        public static string CONSTEQUAL = " = ";
+        public static string CONSTOPEN = "(";
+        public static string CONSTOR = " OR ";
+        public static string CONTRACT_SEARCH_PANEL = "CONTRACT_SEARCH_PANEL";
+        public static string EMPTY_STRING = "";
+        public static string ERRORINVALIDSYMBOL = "Errorinvalidsymbol";
+        public static string ERRORSTR5 = "Errorstr5";
+        public static string ERRORSTR8 = "Errorstr8";
+        public static string EXCHANGE = "EXCHANGE";
+        public static string FILLDETAILSTABWITHCONTRACTERROR = "Filldetailstabwithcontracterror";
+        public static string LSTCNTRCLKERROR = "Lstcntrclkerror";
+        public static string MARKET = "MARKET";
+        public static int MSGCOUNTINDX = 2;
+        public static string NO_SECURITY_EXISTS = "No security exists";
+        public static string OPENPOS = "OPENPOS";
+        public static string PARAMBOID = "boid";
+        public static string PARAMCALENDARTYPE = "calendartype";
+        public static string PARAMDEALERID = "dealerid";
+        public static string PARAMDISTANCETOEXPIRY = "distancetoexpiry";
+        public static string PARAMENCF = "encf";
+        public static string PARAMEXCHSCRIP = "exchscrip";
+        public static string PARAMEXCHSEGMENT = "exchsegment";
+        public static string PARAMID = "id";
+        public static string PARAMLOCATIONID = "locationid";
+        public static string PARAMPRICE = "price";
+        public static string PARAMQTY = "qty";
+        public static string PARAMSCRIP = "scrip";
+        public static string PARAMTRADERID = "traderid";
+        public static string PARAMTRANDATE = "trandate";
+        public static string QUERYTYPE = "QUERYTYPE";
+        public static string QUERY_STRING_ALL = "ALL";
+        public static string SEARCHTHREADERROR = "Searchthreaderror";
+        public static string SERVLET_NAME_CURRENCY_CONTRACTS_SEARCH = "currencyContractsSearch";
+        public static string SHOWCNTRCTERROR = "Showcntrcterror";
+        public static string SYMBOL = "SYMBOL";
+        public static string Seperator = "|";
+        public static string TOKENNO = "TOKENNO";
+        public static string TOTALCOUNT = "TOTALCOUNT";
+    }
 }

@@ -99,5 +99,10 @@ namespace Constants
         /// be changed together.
         /// </summary>
         public static int NUMBER_OF_SECURITY_PARAMETERS = 18;
+
+        /// <summary>
+        /// Names, codes and texts that the screens read from this class.
+        /// </summary>
+        public static String ADDITIONAL_YES_DATA = "Y";
     }
 }

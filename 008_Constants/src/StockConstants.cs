@@ -114,6 +114,43 @@ namespace Constants
         public static String URL_GET_ZALRORO_SUMMARY = "getZALROROSummary";
         public static String URL_GET_DELTA_ZALRORO_SUMMARY = "getDeltaZALROROSummary";
 
-      
+        /// <summary>
+        /// Names, codes and texts that the screens read from this class.
+        /// </summary>
+        public static String ALL = "ALL";
+        public static String AND_SEPARATOR = " AND ";
+        public static String BRACKET_CLOSE = ")";
+        public static String BRACKET_OPEN = "(";
+        public static String COMMAND_GET_ORDERS = "COMMAND_GET_ORDERS";
+        public static String CONST_SELECT = "CONST_SELECT";
+        public static String EMPTYSTRING = "";
+        public static String EQUAL = " = ";
+        public static String EQUALS = "=";
+        public static String EXPIRY_DATE = "EXPIRY_DATE";
+        public static String FLD_TOTAL_PENDING_QTY = "FLD_TOTAL_PENDING_QTY";
+        public static String FLD_TOTAL_TRADED_QTY_IN_ORDERBOOK = "FLD_TOTAL_TRADED_QTY_IN_ORDERBOOK";
+        public static String FLD_VALUE = "FLD_VALUE";
+        public static String FORWARD_SLASH = "/";
+        public static String GREATER_THAN = ">";
+        public static String LESS_THAN_ZERO = "<0";
+        public static String LIKE = " LIKE ";
+        public static String LOGICAL_AND = " AND ";
+        public static String LOGICAL_OR = " OR ";
+        public static String MK_ALL = "ALL";
+        public static String NEGATION_OPERATOR = "NOT ";
+        public static String NOT_EQUALS = "<>";
+        public static String NULL_STRING = "";
+        public static String OR_SEPARATOR = " OR ";
+        public static String PATH_SEPARATOR = "\\";
+        public static String PERCENTAGE = "%";
+        public static String SEMI_COLON = ";";
+        public static String SINGLE_DELETE = "SINGLE_DELETE";
+        public static String SINGLE_QUOTE = "'";
+        public static String STIRNG_QUOTE = "\"";
+        public static String STRING_BARROW = "->";
+        public static String STR_BOOKTYPEUDF = "STR_BOOKTYPEUDF";
+        public static String WILDCHAR_QUERY = "%";
+        public static String ZERO = "0";
+        public static String savedOrderStatus = "savedOrderStatus";
     }
 }

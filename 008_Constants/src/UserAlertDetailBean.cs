@@ -87,5 +87,10 @@ namespace Constants
         /// </summary>
         public static int VALUE_TYPE_AMOUNT= 1;
         public static int VALUE_TYPE_PERCENTAGE= 2;
+
+        /// <summary>
+        /// Names, codes and texts that the screens read from this class.
+        /// </summary>
+        public static string PRICE_LAST_PRICE = "PRICE_LAST_PRICE";
     }
 }

@@ -29,5 +29,10 @@ namespace Constants
         /// Hand-set literal 16, not derived from the fields.
         /// </summary>
         public static int NUMBER_OF_USERALERTMESSAGE_PARAMETERS=16;
+
+        /// <summary>
+        /// Names, codes and texts that the screens read from this class.
+        /// </summary>
+        public static string f_Groups = "Groups";
     }
 }

@@ -359,5 +359,55 @@ namespace Constants
         public static string SERVLET_SPANMARGIN = "/UserManager/spanmargin";
 
         public static  string SPANPARAMMARKET = "market";
+
+        /// <summary>
+        /// Names, codes and texts that the screens read from this class.
+        /// </summary>
+        public static String ADD = "ADD";
+        public static String CMDADD = "CMDADD";
+        public static String CMDDONE = "CMDDONE";
+        public static String CMDFIND = "CMDFIND";
+        public static String CMDREMOVE = "CMDREMOVE";
+        public static String CTLFOUNDLIST = "CTLFOUNDLIST";
+        public static String CTLFOUNDLISTSCREENNAME = "CTLFOUNDLISTSCREENNAME";
+        public static String CTLFOUNDLISTTITLE = "Ctlfoundlisttitle";
+        public static String DONE = "DONE";
+        public static String EMPTY_STRING = "";
+        public static String ERR_CANT_SEARCH = "Err cant search";
+        public static String ERR_TITLE_BAD_SEARCH = "Err title bad search";
+        public static String FIND = "FIND";
+        public static String FORMTEXT = "Formtext";
+        public static String HEADER_EMAIL_ID = "Header email id";
+        public static String HEADER_IS_UNREGISTERED = "Header is unregistered";
+        public static String HEADER_LGN = "Header lgn";
+        public static String HEADER_MOBILE_NO = "Header mobile no";
+        public static String HEADER_MOD = "Header mod";
+        public static String HEADER_VERIFICATION_MODE = "Header verification mode";
+        public static String LBLBACKOFFICEID = "LBLBACKOFFICEID";
+        public static String LBLBACKOFFICEID_TEXT = "Lblbackofficeid text";
+        public static String LBLID = "LBLID";
+        public static String LBLID_TEXT = "Lblid text";
+        public static String LBLLOGINID = "LBLLOGINID";
+        public static String LBLLOGINID_TEXT = "Lblloginid text";
+        public static String LBLNAME = "LBLNAME";
+        public static String LBLNAME_TEXT = "Lblname text";
+        public static String LBXADDED = "LBXADDED";
+        public static String MODULE_HEADER_OTP = "Module header otp";
+        public static String MORE_THAN_ONE = "More than one";
+        public static String MSG_RECORDCOUNT = "Msg recordcount";
+        public static String MSG_RECORDCOUNT_POSTFIX = "Msg recordcount postfix";
+        public static String NO_RECORD_SELECTED = "No record selected";
+        public static String PARAMSUBUSER = "subuser";
+        public static String PARAMUSER = "user";
+        public static String PNLSEARCH = "PNLSEARCH";
+        public static String REMOVE = "REMOVE";
+        public static String RESPONSE_ALERT = "Response alert";
+        public static String RES_OTP_RESEND_SUCCESS = "Res otp resend success";
+        public static String SEARCHCONST = "SEARCHCONST";
+        public static String SERVLET_USER_SEARCH_CNT_DELIMT = "userSearchCntDelimt";
+        public static String TXTBACKOFFICEID = "TXTBACKOFFICEID";
+        public static String TXTID = "TXTID";
+        public static String TXTLOGINID = "TXTLOGINID";
+        public static String TXTNAME = "TXTNAME";
     }
 }

@@ -24,5 +24,10 @@ namespace Constants
 
         public static String URL_PRE_EDIT_DP = "/UserManager/preEditUserDp";
         public static String URL_EDIT_DP = "/UserManager/editUserDp";
+
+        /// <summary>
+        /// Names, codes and texts that the screens read from this class.
+        /// </summary>
+        public static String DOWNLOAD_DATE = "DOWNLOAD_DATE";
     }
 }

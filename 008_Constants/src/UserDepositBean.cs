@@ -75,5 +75,18 @@ namespace Constants
         public static string f_Field5 = "Field5";
         public static string f_Field6 = "Field6";
         public static string f_Field7 = "Field7";
+
+        /// <summary>
+        /// Names, codes and texts that the screens read from this class.
+        /// </summary>
+        public static string EXCLUDE_BUY_OPTION = "EXCLUDE_BUY_OPTION";
+        public static string PARAMCATEGORYCOMMODITY = "categorycommodity";
+        public static string f_BackOfficeId = "BackOfficeId";
+        public static string f_ExcludeBuyOption = "ExcludeBuyOption";
+        public static string f_LoginId = "LoginId";
+        public static string f_MTMMaxRange = "MTMMaxRange";
+        public static string f_MTMMinRange = "MTMMinRange";
+        public static string f_MTMPFilterTypeName = "MTMPFilterTypeName";
+        public static string f_MTMPFilterTypeValue = "MTMPFilterTypeValue";
     }
 }

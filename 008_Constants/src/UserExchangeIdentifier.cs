@@ -39,5 +39,20 @@ namespace Constants
         public static String SERVLET_NAME_ADD_EXCHANGEiDENTIFIER = "/UserManager/addExchangeIdentifier";
         public static String SERVLET_NAME_FIND_EXCHANGEIDENTIFIER = "/UserManager/findExchangeIdentifier";
         public static String SERVLET_NAME_DELETE_EXCHANGEiDENTIFIER = "/UserManager/deleteExchangeIdentifier";
+
+        /// <summary>
+        /// Names, codes and texts that the screens read from this class.
+        /// </summary>
+        public static String BRCODE_EMPTY = "Brcode empty";
+        public static Int32 MINIMUM_DIGIT_FOR_PROGRAM_CODE = 4;
+        public static Int32 MIN_VALUE_FOR_ZALVITRO_BROKER = 1;
+        public static String NO_4_DIGIT_FOR_OTHER_EXC = "No 4 digit for other exc";
+        public static String PINCODE_EMPTY = "Pincode empty";
+        public static Int32 PINCODE_MINIMUM_LENGTH = 6;
+        public static String PROGRAMCODE_EMPTY = "Programcode empty";
+        public static String SELECT_BROKER_MESSAGE = "Select broker message";
+        public static String SELECT_TRADER_MESSAGE = "Select trader message";
+        public static String SELECT_VENDORCODE_MESSAGE = "Select vendorcode message";
+        public static String VENDOR_NEEDS_PRG_CODE = "Vendor needs prg code";
     }
 }

@@ -35,5 +35,13 @@ namespace Constants
         /// field-name strings in all, counting the creator and check-flag entries.
         /// </summary>
         public static int NUMBER_OF_STOCKGROUP_PARAMETERS = 16;
+
+        /// <summary>
+        /// Names, codes and texts that the screens read from this class.
+        /// </summary>
+        public static string LOCATION_NAME = "LOCATION_NAME";
+        public static string MSG_AND_SYMBOL = "Msg and symbol";
+        public static string MSG_NO_DATA_FOR_LOCATION_NAME = "Msg no data for location name";
+        public static string SYMBOL = "SYMBOL";
     }
 }

@@ -62,5 +62,25 @@ namespace Constants
         /// The value uses mixed case, "Currency", so it must be matched with that exact casing.
         /// </summary>
         public static string SERVLET_NAME_GET_ZALVITRO_Currency_CONTRACT_DETAILS = "GET_ZALVITRO_Currency_CONTRACT_DETAILS";
+
+        /// <summary>
+        /// Names, codes and texts that the screens read from this class.
+        /// </summary>
+        public static int ColumnHeaders_SIZE_ExpiryDate = 100;
+        public static int ColumnHeaders_SIZE_ID = 100;
+        public static int ColumnHeaders_SIZE_InstrumentName = 100;
+        public static int ColumnHeaders_SIZE_OptionType = 100;
+        public static int ColumnHeaders_SIZE_Series = 100;
+        public static int ColumnHeaders_SIZE_SeriesName = 100;
+        public static int ColumnHeaders_SIZE_StrikePrice = 100;
+        public static string ERROR_IN_DISPLAY_CONTRACT = "Error in display contract";
+        public static string ERROR_IN_FETCH_CONTRACT = "Error in fetch contract";
+        public static string ERROR_IN_FIND_CONTRACT = "Error in find contract";
+        public static string ERROR_IN_SELECT_CONTRACT = "Error in select contract";
+        public static string ERROR_IN_SHOW_CONTRACT = "Error in show contract";
+        public static string ERROR_IN_SORT_COLUMN = "Error in sort column";
+        public static string INSERT_SYMBOL = "INSERT_SYMBOL";
+        public static int NUM_REC_CURRENCY_CONTRACTS = 100;
+        public static string SERVLET_NAME_GET_CURRENCY_CONTRACT_DETAILS = "getCurrencyContractDetails";
     }
 }

@@ -21,6 +21,7 @@ namespace Constant
         /// The font is written as a comma-separated name, size and style string. Keep that shape if
         /// another font is swapped in.
         /// </summary>
+        public static String GridLinesColor = "GridLinesColor";
         public static String GridFont = "Verdana,12,style=Regular";
         /// <summary>
         /// Row and cell selection use the same colour, so a selected cell only stands out from its
@@ -70,6 +71,10 @@ namespace Constant
             Up,
             DOWN,
             NOCHANGE,
+            CELL_STATE_UP,
+            CELL_STATE_DOWN,
+            CELL_STATE_NOCHANGE,
+            CELL_STATE_NOCHANGE_DUETO_EMPTY_LTP,
         }
 
         /// <summary>

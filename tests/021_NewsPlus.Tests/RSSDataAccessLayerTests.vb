@@ -3,6 +3,15 @@ Imports Xunit
 
 Public Class RSSDataAccessLayerTests
 
+    ''' <summary>
+    ''' The program opens BaseDirectory &amp; "RSS.db". Under Mono the test runner's domain gives its
+    ''' base directory without the closing separator, so the shipped RSS.db is copied to that path.
+    ''' </summary>
+    Shared Sub New()
+        Dim target As String = AppDomain.CurrentDomain.BaseDirectory & "RSS.db"
+        If Not IO.File.Exists(target) Then IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "RSS.db"), target)
+    End Sub
+
     Private Shared Function List(ByVal ParamArray values() As Object) As ArrayList
         Return New ArrayList(values)
     End Function

@@ -150,9 +150,9 @@ Public Class frmExport
                 lstColumnHeader = Nothing
                 ' Releases the runtime wrappers so this process stops holding Excel; the user's
                 ' window stays open.
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(objExcel)
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(objWB)
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(objCurSheet)
+                If System.Runtime.InteropServices.Marshal.IsComObject(objExcel) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(objExcel)
+                If System.Runtime.InteropServices.Marshal.IsComObject(objWB) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(objWB)
+                If System.Runtime.InteropServices.Marshal.IsComObject(objCurSheet) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(objCurSheet)
                 LVCtl1 = Nothing
                 objExcel = Nothing
                 objWB = Nothing
@@ -289,9 +289,9 @@ Public Class frmExport
                 Me.Invoke(DelRunThreadEnd1, "Complete")
                 objWord.Visible = True
                 objWord.Activate()
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(objSelection)
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(objWord)
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(objDocument)
+                If System.Runtime.InteropServices.Marshal.IsComObject(objSelection) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(objSelection)
+                If System.Runtime.InteropServices.Marshal.IsComObject(objWord) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(objWord)
+                If System.Runtime.InteropServices.Marshal.IsComObject(objDocument) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(objDocument)
                 LVCtl1 = Nothing
                 objSelection = Nothing
                 objWord = Nothing
@@ -371,8 +371,8 @@ Public Class frmExport
             objTable.Rows(1).Range.Font.Bold = 1
             objTable.Rows(1).Range.Font.Name = FONT_TAHOMA
             objTable.Rows(1).Range.Font.Size = 8
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(objRange)
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(objTable)
+            If System.Runtime.InteropServices.Marshal.IsComObject(objRange) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(objRange)
+            If System.Runtime.InteropServices.Marshal.IsComObject(objTable) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(objTable)
             lstColumnHeader.Clear()
             lstColumnHeader = Nothing
             objLV = Nothing

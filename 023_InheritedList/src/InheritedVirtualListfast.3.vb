@@ -12,7 +12,7 @@ Imports Microsoft.VisualBasic.CallType
 Imports System.Text
 Imports System.CodeDom.Compiler
 Imports Infrastructure
-Imports RenmeRioListview
+Imports FasTradeListview
 
 Partial Public Class InheritedVirtualListfast
     Inherits FastObjectListView

@@ -20,7 +20,7 @@ Imports Utilities.Constants
 Imports Utilities.Extensions
 
 Partial Public Class InheritedVirtualListfast
-    Inherits RenmeRioListview.FastObjectListView
+    Inherits FasTradeListview.FastObjectListView
 
 #Region " Component Designer generated code "
 

@@ -26,7 +26,7 @@ Partial Public Class InheritedVirtualListfast
     Private IndexOfLastRecordOfMaxID As Integer
     Private PreviousSortColumnIndex As Integer
     Private Shared MyBoldFont As Font
-    Private IsScrolled As Boolean
+    Private ISScrolling As Boolean
     Private RetrieveQueryArrayColumnNames() As String
     Private objLock As Object
     Private IsTotalRowVisible As Boolean

@@ -861,14 +861,14 @@ Partial Public Class InheritedVirtualListfast
         Dim strValues As String
         Dim alvwcolTemp As Windows.Forms.ListView.ColumnHeaderCollection = Nothing
         frmScreenFieldsobj.Visible = False
-        frmScreenFieldsobj.ScreenId = intScreenID
+        frmScreenFieldsobj.ScreenId = _screenID
         frmScreenFieldsobj.DataForStocks = m_objDataForStocks
         frmScreenFieldsobj.SetLocalDatabaseConnections(objZalroro01Writer, objZalroro02Writer)
-        frmScreenFieldsobj.FetchNSaveToZALRORO = mblnIsFetchAndSaveToZALRORO
+        frmScreenFieldsobj.FetchNSaveToZALRORO = _fetchFromSQLServer
 
         frmScreenFieldsobj.Visible = False
-        If (m_objDataForStocks Is Nothing = True) Or (mThreadId > 0) Then
-            frmScreenFieldsobj.UserId = mThreadId
+        If (m_objDataForStocks Is Nothing = True) Or (_UserId > 0) Then
+            frmScreenFieldsobj.UserId = _UserId
         End If
         RaiseEvent GetColumnProperties(alvwcolTemp)
         If Not alvwcolTemp Is Nothing Then
@@ -892,22 +892,22 @@ Partial Public Class InheritedVirtualListfast
 
     Public Sub mntSelectColumns_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         Call GetValues()
-        frmScreenFieldsobj.ScreenId = intScreenID
+        frmScreenFieldsobj.ScreenId = _screenID
         frmScreenFieldsobj.DataForStocks = m_objDataForStocks
-        If (m_objDataForStocks Is Nothing = True) Or (mThreadId > 0) Then
-            frmScreenFieldsobj.UserId = mThreadId
+        If (m_objDataForStocks Is Nothing = True) Or (_UserId > 0) Then
+            frmScreenFieldsobj.UserId = _UserId
         End If
-        frmScreenFieldsobj.FetchNSaveToZALRORO = mblnIsFetchAndSaveToZALRORO
+        frmScreenFieldsobj.FetchNSaveToZALRORO = _fetchFromSQLServer
         Me.Parent.Visible = False
         ' For these screen ids the dialog also receives the live Columns collection.
-        If (intScreenID = 86) _
-                        OrElse (intScreenID = 9000) _
-                        OrElse (intScreenID = 911) _
-                        OrElse (intScreenID = 87) _
-                        OrElse (intScreenID = 88) _
-                        OrElse (intScreenID = 89) _
-                        OrElse (intScreenID = 90) _
-                        OrElse intScreenID = 2000 Then
+        If (_screenID = 86) _
+                        OrElse (_screenID = 9000) _
+                        OrElse (_screenID = 911) _
+                        OrElse (_screenID = 87) _
+                        OrElse (_screenID = 88) _
+                        OrElse (_screenID = 89) _
+                        OrElse (_screenID = 90) _
+                        OrElse _screenID = 2000 Then
             frmScreenFieldsobj.ColumnsForNetPosition = Me.Columns
         End If
         frmScreenFieldsobj.ShowInTaskbar = False

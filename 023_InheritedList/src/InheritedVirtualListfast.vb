@@ -245,13 +245,13 @@ Partial Public Class InheritedVirtualListfast
     Private strFrmName As String
     Private filepath As Long
     Private ibloinverted As Boolean
-    Private objgetdata As GetDataForStocks
+    Private m_objDataForStocks As GetDataForStocks
     Private iIntActive As Integer
     Private iintDeactive As Integer
-    Private iColumnDetails() As ColumnDetail
+    Private arrColumnDetails() As ColumnDetail
     Private ibloColumnDetailsLoaded As Boolean
 
-    Private iDefaultColumnCount As Integer
+    Private intColumnCount As Integer
 
     Public Event GetColumnProperties As GetColumnPropertiesEventHandler
     Public Event ColumnResizePositionComplete As ColumnResizePositionCompleteEventHandler
@@ -264,8 +264,8 @@ Partial Public Class InheritedVirtualListfast
     Private strUserName As String = "DemoUser"
 
     Private shrTrialLimitCount As Short = 1
-    Private iSQLConnection As SqlConnection
-    Private iTmpSQLConnection As SqlConnection
+    Private objZalroro01Writer As SqlConnection
+    Private objZalroro02Writer As SqlConnection
 
     Private ibloChangeFormColor As Boolean = True
     Private blCheckboxvisibility As Boolean = True
@@ -332,7 +332,7 @@ Partial Public Class InheritedVirtualListfast
     Private hTableTmp As Hashtable
     Private iHide As Boolean
 
-    Private windowScreenFields As frmScreenFields
+    Private frmScreenFieldsobj As frmScreenFields
 
     Private IBlnLoadpersist As Boolean = False
 

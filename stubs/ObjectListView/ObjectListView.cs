@@ -223,6 +223,40 @@ namespace FasTradeListview
     }
 
     /// <summary>
+    /// The rows of an object list. The list is virtual, so clearing or removing rows removes their
+    /// objects, and walking the rows walks the rows shown.
+    /// </summary>
+    public class ObjectListViewItemCollection : ListView.ListViewItemCollection
+    {
+        private readonly ObjectListView owner;
+
+        public ObjectListViewItemCollection(ObjectListView owner) : base(owner)
+        {
+            this.owner = owner;
+        }
+
+        public override void Clear()
+        {
+            owner.ClearObjects();
+        }
+
+        public override void RemoveAt(int index)
+        {
+            owner.RemoveObjectAt(index);
+        }
+
+        public override void Remove(ListViewItem item)
+        {
+            if (item is OLVListItem row) owner.RemoveObject(row.RowObject);
+        }
+
+        public new IEnumerator GetEnumerator()
+        {
+            for (int i = 0; i < owner.GetItemCount(); i++) yield return owner.GetItem(i);
+        }
+    }
+
+    /// <summary>
     /// A list view over model objects. It runs in virtual mode: the rows are built from the shown
     /// models when the control asks for them.
     /// </summary>
@@ -242,10 +276,12 @@ namespace FasTradeListview
         private readonly FastObjectListDataSource dataSource;
         private readonly HashSet<object> checkedObjects = new HashSet<object>();
         private bool initializing;
+        private readonly ObjectListViewItemCollection items;
 
         public ObjectListView()
         {
             dataSource = new FastObjectListDataSource(this);
+            items = new ObjectListViewItemCollection(this);
             VirtualMode = true;
             View = View.Details;
             OverlayText = new TextAdornment();
@@ -255,6 +291,8 @@ namespace FasTradeListview
         public event EventHandler<ScrollEventArgs> Scroll;
 
         internal FastObjectListDataSource DataSource => dataSource;
+
+        public new ObjectListViewItemCollection Items => items;
 
         public TextAdornment OverlayText { get; set; }
         public bool ShowCommandMenuOnRightClick { get; set; }

@@ -14,13 +14,30 @@ Public Class MyMessage
   ''' </summary>
   Public Shared MY_TITLE As String
 
+  ''' <summary>
+  ''' The modes that the rights-and-limits editor is opened in, from its add and edit buttons; it
+  ''' compares them with the upper-cased mode.
+  ''' </summary>
+  Public Const BUTTON_ADD As String = "ADD"
+  Public Const BUTTON_EDIT As String = "EDIT"
+  Public Const BUTTON_ADD_ALL As String = "ADD_ALL"
+  Public Const BUTTON_EDIT_ALL As String = "EDIT_ALL"
+
   Public Sub New()
     MyBase.New()
 
     ' Under OnExplicitShutdown the WPF application no longer ends when its last window closes, so
     ' closing a dialog shown with no other window open does not end the program. It then has to
     ' call Shutdown itself. This runs only when an instance is constructed, never from the Shared
-    ' Show calls, and needs Application.Current to exist.
+    ' Show calls, and needs Application.Current to exist. Mono has no WPF: loading it fails there,
+    ' and there is no WPF application to set.
+    Try
+      _SetWpfShutdownMode()
+    Catch ex As IO.FileNotFoundException
+    End Try
+  End Sub
+
+  Private Shared Sub _SetWpfShutdownMode()
     System.Windows.Application.Current.ShutdownMode = System.Windows.ShutdownMode.OnExplicitShutdown
   End Sub
 
@@ -35,26 +52,26 @@ Public Class MyMessage
       objCustomDialogWindow._lblFooter.Text = p_DialogInfo.FooterText
       ' Text without an icon keeps the label and collapses only the image.
       If p_DialogInfo.FooterIcon = CustomDialogIcons.None Then
-        objCustomDialogWindow._imgFooter.Visibility = Visibility.Collapsed
+        objCustomDialogWindow._imgFooter.Visible = False
       Else
         ' Reached only for an icon other than None, so _GetCustomDialogIcon never hands Nothing to
-        ' the BitmapImage constructor.
+        ' IconImage.
         Dim uriImage As Uri = _GetCustomDialogIcon(p_DialogInfo.FooterIcon)
-        objCustomDialogWindow._imgFooter.Source = New BitmapImage(uriImage)
+        objCustomDialogWindow._imgFooter.Image = CustomDialogWindow.IconImage(uriImage)
       End If
     Else
-      objCustomDialogWindow._lblFooter.Visibility = Visibility.Collapsed
-      objCustomDialogWindow._imgFooter.Visibility = Visibility.Collapsed
+      objCustomDialogWindow._lblFooter.Visible = False
+      objCustomDialogWindow._imgFooter.Visible = False
     End If
 
     ' As with the footer, None collapses the image so no empty space is kept for it.
     If p_DialogInfo.InstructionIcon = CustomDialogIcons.None Then
-      objCustomDialogWindow._Imginstruction.Visibility = Visibility.Collapsed
+      objCustomDialogWindow._Imginstruction.Visible = False
 
     Else
 
       Dim uriImage As Uri = _GetCustomDialogIcon(p_DialogInfo.InstructionIcon)
-      objCustomDialogWindow._Imginstruction.Source = New BitmapImage(uriImage)
+      objCustomDialogWindow._Imginstruction.Image = CustomDialogWindow.IconImage(uriImage)
     End If
 
     objCustomDialogWindow._lblInstruction.Text = p_DialogInfo.InstructionText
@@ -65,7 +82,7 @@ Public Class MyMessage
     If p_DialogInfo.AdditionalDetailsText.Length > 0 Then
       objCustomDialogWindow._txtAdditionalDetails.Text = p_DialogInfo.AdditionalDetailsText
     Else
-      objCustomDialogWindow._expAdditionalDetails.Visibility = Visibility.Collapsed
+      objCustomDialogWindow._expAdditionalDetails.Visible = False
     End If
 
     ' set button visibility and focus-properties based on rules
@@ -114,47 +131,47 @@ Public Class MyMessage
     ' whatever visibility the window gave it.
     Select Case p_DialogInfo.Buttons
       Case CustomDialogButtons.OK
-        p_dlg._btnCancel.Visibility = Visibility.Collapsed
-        p_dlg._btnNo.Visibility = Visibility.Collapsed
-        p_dlg._btnYes.Visibility = Visibility.Collapsed
+        p_dlg._btnCancel.Visible = False
+        p_dlg._btnNo.Visible = False
+        p_dlg._btnYes.Visible = False
 
       Case CustomDialogButtons.OKCancel
 
-        p_dlg._btnNo.Visibility = Visibility.Collapsed
-        p_dlg._btnYes.Visibility = Visibility.Collapsed
+        p_dlg._btnNo.Visible = False
+        p_dlg._btnYes.Visible = False
 
       Case CustomDialogButtons.YesNo
-        p_dlg._btnOK.Visibility = Visibility.Collapsed
-        p_dlg._btnCancel.Visibility = Visibility.Collapsed
+        p_dlg._btnOK.Visible = False
+        p_dlg._btnCancel.Visible = False
       Case CustomDialogButtons.YesNoCancel
-        p_dlg._btnOK.Visibility = Visibility.Collapsed
+        p_dlg._btnOK.Visible = False
       ' An undefined Buttons value throws before any default or cancel button is assigned.
       Case Else
         Throw New ArgumentOutOfRangeException(PG_ErrorImages.NameNotDefined, _
           p_DialogInfo.Buttons.ToString, PG_ErrorImages.EnumNotDefined)
     End Select
 
-    ' set default button here, need to set IsDefault, IsCancel
+    ' set default button here, need to set AcceptButton, CancelButton
     ' based on which button is default
     Select Case p_DialogInfo.DefaultButton
-      ' IsDefault makes a button answer Enter, and IsCancel makes it answer Escape. The Cancel
-      ' case sets only IsDefault, so no button is marked IsCancel then. In every other case Cancel
-      ' gets IsCancel whether or not it is visible.
+      ' AcceptButton answers Enter, and CancelButton answers Escape (a hidden button does not).
+      ' The Cancel case sets only AcceptButton, so no button answers Escape then. In every other
+      ' case Cancel is the CancelButton.
       Case CustomDialogResults.Cancel
-        p_dlg._btnCancel.IsDefault = True
+        p_dlg.AcceptButton = p_dlg._btnCancel
       Case CustomDialogResults.No
-        p_dlg._btnNo.IsDefault = True
-        p_dlg._btnCancel.IsCancel = True
-      ' No IsDefault is set, so Enter picks no button. Every overload without a DefaultButton
+        p_dlg.AcceptButton = p_dlg._btnNo
+        p_dlg.CancelButton = p_dlg._btnCancel
+      ' No AcceptButton is set, so Enter picks no button. Every overload without a DefaultButton
       ' argument lands here.
       Case CustomDialogResults.None
-        p_dlg._btnCancel.IsCancel = True
+        p_dlg.CancelButton = p_dlg._btnCancel
       Case CustomDialogResults.OK
-        p_dlg._btnOK.IsDefault = True
-        p_dlg._btnCancel.IsCancel = True
+        p_dlg.AcceptButton = p_dlg._btnOK
+        p_dlg.CancelButton = p_dlg._btnCancel
       Case CustomDialogResults.Yes
-        p_dlg._btnYes.IsDefault = True
-        p_dlg._btnCancel.IsCancel = True
+        p_dlg.AcceptButton = p_dlg._btnYes
+        p_dlg.CancelButton = p_dlg._btnCancel
 
 
       Case Else

@@ -1,0 +1,149 @@
+''' <summary>
+''' The icons, buttons and results of the program's message box (MyMessage). The dialog knows six
+''' icons, four button sets and five results; the parts name them under many other names, each of
+''' which stands here for the one it means.
+''' </summary>
+Public Enum CustomDialogIcons
+    None = 0
+    Information = 1
+    Question = 2
+    Shield = 3
+    [Stop] = 4
+    Warning = 5
+    Cancel = [Stop]
+    ccdbiError = [Stop]
+    CDIcon_Error = [Stop]
+    cdiError = [Stop]
+    ciError = [Stop]
+    cMyError = [Stop]
+    Critical = [Stop]
+    CriticalError = [Stop]
+    Cross = [Stop]
+    CUSTOMDIALOG_ICON_Error = [Stop]
+    DarkError = [Stop]
+    DI_Error = [Stop]
+    DialogError = [Stop]
+    diError = [Stop]
+    dlgicHand = [Stop]
+    dlgIconError = [Stop]
+    ERR = [Stop]
+    [Error] = [Stop]
+    ERROR_ = [Stop]
+    ERROR_ICON = [Stop]
+    Error_Renamed = [Stop]
+    ErrorCustomDialog = [Stop]
+    ErrorIcon = [Stop]
+    ErrorMessageBox = [Stop]
+    Exception = [Stop]
+    Failure = [Stop]
+    Fatal = [Stop]
+    icn_Critical_ = [Stop]
+    ICON_ERROR = [Stop]
+    IconError = [Stop]
+    iCritical = [Stop]
+    iError = [Stop]
+    msError = [Stop]
+    MSG_ICON_ERROR = [Stop]
+    MSG_ICON_STOP = [Stop]
+    msgError = [Stop]
+    msgIconError = [Stop]
+    msgIconStop = [Stop]
+    MY_Error = [Stop]
+    Reject = [Stop]
+    StopSign = [Stop]
+    xcIcon_ERROR = [Stop]
+    ccdbiInfo = Information
+    CDIcon_Information = Information
+    cdiInformation = Information
+    cdMSInformation = Information
+    DI_Information = Information
+    DialogInformation = Information
+    dlgicInfo = Information
+    dlgIconInformation = Information
+    FTAlerter = Information
+    icn_Information_ = Information
+    Icon_Information = Information
+    IconInformation = Information
+    iInformation = Information
+    Info = Information
+    Info_Small = Information
+    InforIcon = Information
+    INFORMATION_ = Information
+    INFORMATION_ICON = Information
+    InformationCustomDialog = Information
+    INFORMATIONICON = Information
+    MB_ICONINFORMATION = Information
+    MessageBoxIcon = Information
+    MessageIcon = Information
+    MG_INFO = Information
+    MG_SUCCESS = Information
+    msInformation = Information
+    MY_Information = Information
+    MY_MESSAGE_INFORMATION = Information
+    Ok = Information
+    SUCCESS = Information
+    cdiExclamation = Warning
+    CDIWarning = Warning
+    cdMSExclamation = Warning
+    cMyExclamation = Warning
+    Exclamation = Warning
+    Icon_Warning = Warning
+    IconExclamation = Warning
+    IconWarning = Warning
+    iExclamation = Warning
+    ImageExclamation = Warning
+    IMPORTANT = Warning
+    Invalid = Warning
+    msgIconWarning = Warning
+    MY_EXCLAMATION = Warning
+    MY_MESSAGE_EXCLAMATION = Warning
+    MY_MESSAGE_WARNING = Warning
+    SelectionRequired = Warning
+    Validation = Warning
+    WARNING_ = Warning
+    WARNING_ICON = Warning
+    Warning_Small = Warning
+    xcIcon_WARNING = Warning
+    ccdbiQuestion = Question
+    cdiQuestion = Question
+    dlgicQues = Question
+    IconConfirm = Question
+    MY_Question = Question
+    QUESTION_ICON = Question
+End Enum
+
+Public Enum CustomDialogButtons
+    OK = 0
+    OKCancel = 1
+    YesNo = 2
+    YesNoCancel = 3
+    dlgbtnOK = OK
+    RetryCancel = OKCancel
+    Button_Yes_No = YesNo
+    ccdbbYesNo = YesNo
+    cdbYesNo = YesNo
+    iYesNo = YesNo
+    MY_Yes_No = YesNo
+    Yes_No = YesNo
+    AbortRetryIgnore = YesNoCancel
+    MY_MESSAGE_AS_YESNOCANCEL = YesNoCancel
+End Enum
+
+''' <summary>
+''' The button pressed. Retry is the OK of a RetryCancel box; Abort is the Yes of an
+''' AbortRetryIgnore box.
+''' </summary>
+Public Enum CustomDialogResults
+    None = 0
+    OK = 1
+    Cancel = 2
+    Yes = 3
+    No = 4
+    dlgresOK = OK
+    Retry = OK
+    cdrYes = Yes
+    MY_Yes = Yes
+    Abort = Yes
+    ccdbrNo = No
+    iNo = No
+End Enum

@@ -376,14 +376,15 @@ namespace ZALVITRODirectController
 
             try
             {
-                // The socket is bound to the interface address and the port. The multicast group
-                // is joined afterwards on that socket.
-                mobjUDPIPEndPoint = new IPEndPoint(mobjUDPInterfaceIP, mintUDPPortToListen);
+                // The socket is bound to any address and the port, and the multicast group is
+                // joined on the interface: a socket bound to the interface address gets no
+                // multicast packets on Linux (Mono).
+                mobjUDPIPEndPoint = new IPEndPoint(IPAddress.Any, mintUDPPortToListen);
                 mobjUDPClient = new System.Net.Sockets.UdpClient(mobjUDPIPEndPoint);
                 // ReuseAddress is set after the bind. For it to affect the bind, it must be set on
                 // the socket before binding.
                 mobjUDPClient.Client.SetSocketOption(SocketOptionLevel.Socket,SocketOptionName.ReuseAddress, true);
-                mobjUDPClient.JoinMulticastGroup(mobjUDPIPAddressToListen);
+                mobjUDPClient.JoinMulticastGroup(mobjUDPIPAddressToListen, mobjUDPInterfaceIP);
 
                 // Starts a receive chain in which each callback issues the next BeginReceive. If
                 // any receive is not re-armed, listening stops.

@@ -148,7 +148,7 @@ namespace ZALVITROCommodityDirectController
                                 break;
                             }
                             objSubStructure.BuyPricePoints[intTempCounter].TotalBidQty = CommodityBinaryFormatter.GetDecompressedNativeShortLongLong(pobjBytes, ref offset, objSubStructure.BuyPricePoints[intTempCounter - 1].TotalBidQty);
-                            objSubStructure.BuyPricePoints[intTempCounter].NoOfBid = CommodityBinaryFormatter.GetDecompressedNativeUnsignedShortLongLong(pobjBytes, ref offset, objSubStructure.BuyPricePoints[intTempCounter - 1].NoOfBid);
+                            objSubStructure.BuyPricePoints[intTempCounter].NoOfBid = CommodityBinaryFormatter.GetDecompressedNativeUnsignedShortLongLong(pobjBytes, ref offset, (long)objSubStructure.BuyPricePoints[intTempCounter - 1].NoOfBid);
                             objSubStructure.BuyPricePoints[intTempCounter].Filler1 = CommodityBinaryFormatter.GetDecompressedNativeShortLongLong(pobjBytes, ref offset, objSubStructure.BuyPricePoints[intTempCounter - 1].Filler1);
                             objSubStructure.BuyPricePoints[intTempCounter].Filler2 = CommodityBinaryFormatter.GetDecompressedNativeShortLong(pobjBytes, ref offset, objSubStructure.BuyPricePoints[intTempCounter - 1].Filler2);
                         }
@@ -181,7 +181,7 @@ namespace ZALVITROCommodityDirectController
                                 break;
                             }
                             objSubStructure.SellPricePoints[intTempCounter].TotalBidQty = CommodityBinaryFormatter.GetDecompressedNativeShortLongLong(pobjBytes, ref offset, objSubStructure.SellPricePoints[intTempCounter - 1].TotalBidQty);
-                            objSubStructure.SellPricePoints[intTempCounter].NoOfBid = CommodityBinaryFormatter.GetDecompressedNativeUnsignedShortLongLong(pobjBytes, ref offset, objSubStructure.SellPricePoints[intTempCounter - 1].NoOfBid);
+                            objSubStructure.SellPricePoints[intTempCounter].NoOfBid = CommodityBinaryFormatter.GetDecompressedNativeUnsignedShortLongLong(pobjBytes, ref offset, (long)objSubStructure.SellPricePoints[intTempCounter - 1].NoOfBid);
                             objSubStructure.SellPricePoints[intTempCounter].Filler1 = CommodityBinaryFormatter.GetDecompressedNativeShortLongLong(pobjBytes, ref offset, objSubStructure.SellPricePoints[intTempCounter - 1].Filler1);
                             objSubStructure.SellPricePoints[intTempCounter].Filler2 = CommodityBinaryFormatter.GetDecompressedNativeShortLong(pobjBytes, ref offset, objSubStructure.SellPricePoints[intTempCounter - 1].Filler2);
                         }

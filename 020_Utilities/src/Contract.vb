@@ -44,7 +44,7 @@ Public Class Contract
     Private _defaultProtPer As String
     Private _IsDefaultOrdSettings As Boolean
 
-    Property Id() As Int64
+    Property Id() As Int64 Implements IScript.Id
         Get
             Return _Id
         End Get
@@ -53,7 +53,7 @@ Public Class Contract
         End Set
     End Property
 
-    Property Token() As Int64
+    Property Token() As Int64 Implements IScript.Token
         Get
             Return _Token
         End Get
@@ -62,7 +62,7 @@ Public Class Contract
         End Set
     End Property
 
-    Property Symbol() As String
+    Property Symbol() As String Implements IScript.Symbol
         Get
             Return _Symbol
         End Get
@@ -75,7 +75,7 @@ Public Class Contract
     ''' Reads and writes _SecurityId; there is no separate sequence field, so SequenceId and the
     ''' security id are the same value.
     ''' </summary>
-    Property SequenceId() As Int64
+    Property SequenceId() As Int64 Implements IScript.SequenceId
         Get
             Return _SecurityId
         End Get
@@ -84,7 +84,7 @@ Public Class Contract
         End Set
     End Property
 
-    Property ExchangeId() As Int32
+    Property ExchangeId() As Int32 Implements IScript.ExchangeId
         Get
             Return _ExchangeId
         End Get
@@ -93,7 +93,7 @@ Public Class Contract
         End Set
     End Property
 
-    Property MarketId() As Int32
+    Property MarketId() As Int32 Implements IScript.MarketId
         Get
             Return _MarketId
         End Get
@@ -132,7 +132,7 @@ Public Class Contract
         End Set
     End Property
 
-    Property Name() As String
+    Property Name() As String Implements IScript.Name
         Get
             Return _Name
         End Get
@@ -208,7 +208,7 @@ Public Class Contract
         End Set
     End Property
 
-    Property BoardLotQuantity() As Int64
+    Property BoardLotQuantity() As Int64 Implements IScript.BoardLotQuantity
         Get
             Return _BoardLotQuantity
         End Get
@@ -217,7 +217,7 @@ Public Class Contract
         End Set
     End Property
 
-    Property TickSize() As Int64
+    Property TickSize() As Int64 Implements IScript.TickSize
         Get
             Return _TickSize
         End Get
@@ -289,7 +289,7 @@ Public Class Contract
         End Get
     End Property
 
-    Property defaultDQ() As String
+    Property defaultDQ() As String Implements IScript.defaultDQ
         Get
             Return _defaultDQ
         End Get
@@ -298,7 +298,7 @@ Public Class Contract
         End Set
     End Property
 
-    Property defaultQTY() As String
+    Property defaultQTY() As String Implements IScript.defaultQTY
         Get
             Return _defaultQTY
         End Get
@@ -307,7 +307,7 @@ Public Class Contract
         End Set
     End Property
 
-    Property defaultPrice() As String
+    Property defaultPrice() As String Implements IScript.defaultPrice
         Get
             Return _defaultPrice
         End Get
@@ -317,7 +317,7 @@ Public Class Contract
     End Property
 
 
-    Property defaultProtPer() As String
+    Property defaultProtPer() As String Implements IScript.defaultProtPer
         Get
             Return _defaultProtPer
         End Get
@@ -327,7 +327,7 @@ Public Class Contract
     End Property
 
 
-    Property IsDefaultOrdSettings() As Boolean
+    Property IsDefaultOrdSettings() As Boolean Implements IScript.IsDefaultOrdSettings
         Get
             Return _IsDefaultOrdSettings
         End Get
@@ -335,5 +335,17 @@ Public Class Contract
             _IsDefaultOrdSettings = value
         End Set
     End Property
+
+    Public Property Group As String Implements IScript.Group
+    Public Property T1SettlementType As String Implements IScript.T1SettlementType
+    Public Property State As Integer Implements IScript.State
+    Public Property Stage As String Implements IScript.Stage
+    Public Property DecimalLocator As Integer Implements IScript.DecimalLocator
+    Public Property BCNID As Long Implements IScript.BCNID
+    Public Property NCNID As Long Implements IScript.NCNID
+
+    Public Function Clone() As Object Implements IScript.Clone
+        Return Me.MemberwiseClone()
+    End Function
 
 End Class

@@ -8,7 +8,7 @@ Public Class Security
     Implements IScript
 
     Private _Id As Long
-    Public Property Id() As Long
+    Public Property Id() As Long Implements IScript.Id
         Get
             Return _Id
         End Get
@@ -18,7 +18,7 @@ Public Class Security
     End Property
 
     Private _Symbol As String
-    Public Property Symbol() As String
+    Public Property Symbol() As String Implements IScript.Symbol
         Get
             Return _Symbol
         End Get
@@ -28,7 +28,7 @@ Public Class Security
     End Property
 
     Private _Name As String
-    Public Property Name() As String
+    Public Property Name() As String Implements IScript.Name
         Get
             Return _Name
         End Get
@@ -41,10 +41,10 @@ Public Class Security
     ''' Auto-implemented property. The compiler creates a hidden _SequenceId field, so no other
     ''' member of this class may be declared with that name.
     ''' </summary>
-    Public Property SequenceId As Long
+    Public Property SequenceId As Long Implements IScript.SequenceId
 
     Private _Token As Long
-    Public Property Token() As Long
+    Public Property Token() As Long Implements IScript.Token
         Get
             Return _Token
         End Get
@@ -54,7 +54,7 @@ Public Class Security
     End Property
 
     Private _ExchangeId As Integer
-    Public Property ExchangeId() As Integer
+    Public Property ExchangeId() As Integer Implements IScript.ExchangeId
         Get
             Return _ExchangeId
         End Get
@@ -64,7 +64,7 @@ Public Class Security
     End Property
 
     Private _MarketId As Integer
-    Public Property MarketId() As Integer
+    Public Property MarketId() As Integer Implements IScript.MarketId
         Get
             Return _MarketId
         End Get
@@ -235,7 +235,7 @@ Public Class Security
     ''' Callers must convert them and handle Nothing or non-numeric content.
     ''' </summary>
     Private _defaultDQ As String       'to store default values
-    Public Property defaultDQ As String
+    Public Property defaultDQ As String Implements IScript.defaultDQ
         Get
             Return _defaultDQ
         End Get
@@ -245,7 +245,7 @@ Public Class Security
     End Property
 
     Private _defaultQTY As String       'to store default values
-    Public Property defaultQTY As String
+    Public Property defaultQTY As String Implements IScript.defaultQTY
         Get
             Return _defaultQTY
         End Get
@@ -255,7 +255,7 @@ Public Class Security
     End Property
 
     Private _defaultPrice As String       'to store default values
-    Public Property defaultPrice As String
+    Public Property defaultPrice As String Implements IScript.defaultPrice
         Get
             Return _defaultPrice
         End Get
@@ -265,7 +265,7 @@ Public Class Security
     End Property
 
     Private _defaultProtPer As String       'to store default values
-    Public Property defaultProtPer As String
+    Public Property defaultProtPer As String Implements IScript.defaultProtPer
         Get
             Return _defaultProtPer
         End Get
@@ -278,7 +278,7 @@ Public Class Security
     ''' Starts False, like any Boolean field, until a caller sets it.
     ''' </summary>
     Private _IsDefaultOrdSettings As Boolean 'to store if default order settings are on
-    Public Property IsDefaultOrdSettings As Boolean
+    Public Property IsDefaultOrdSettings As Boolean Implements IScript.IsDefaultOrdSettings
         Get
             Return _IsDefaultOrdSettings
         End Get
@@ -286,5 +286,19 @@ Public Class Security
             _IsDefaultOrdSettings = value
         End Set
     End Property
+
+    Public Property Group As String Implements IScript.Group
+    Public Property T1SettlementType As String Implements IScript.T1SettlementType
+    Public Property TickSize As Long Implements IScript.TickSize
+    Public Property BoardLotQuantity As Long Implements IScript.BoardLotQuantity
+    Public Property State As Integer Implements IScript.State
+    Public Property Stage As String Implements IScript.Stage
+    Public Property DecimalLocator As Integer Implements IScript.DecimalLocator
+    Public Property BCNID As Long Implements IScript.BCNID
+    Public Property NCNID As Long Implements IScript.NCNID
+
+    Public Function Clone() As Object Implements IScript.Clone
+        Return Me.MemberwiseClone()
+    End Function
 
 End Class

@@ -1,0 +1,62 @@
+Namespace UtilitiesHelper
+    ''' <summary>
+    ''' The signed-in user as the login sets it: ids, type, default market watch, and the sub-users
+    ''' and clients the user may trade for. One instance is shared by the whole program.
+    ''' </summary>
+    <Serializable()>
+    Public Class UtilityLoginDetails
+
+        Private Shared mobjInstance As UtilityLoginDetails
+
+        Public Shared Function GETInstance() As UtilityLoginDetails
+            If mobjInstance Is Nothing Then mobjInstance = New UtilityLoginDetails
+            Return mobjInstance
+        End Function
+
+        Public Property UserId As Long
+        Public Property UserLoginId As String
+        Public Property UserBackOfficeId As String
+        Public Property UserType As Integer
+        Public Property LoginKeyValue As String
+        Public Property DefaultMWID As String
+        Public Property MTMAdmin As String
+        Public Property HasSubUsers As Boolean
+        Public Property NumberOfSubUsers As Integer
+        Public Property SubUserIds As String()
+        Public Property SubUserLoginIds As String()
+        Public Property SubUserBackOfficeIds As String()
+        Public Property SubUserDetailsForSmartSearch As UserDetails()
+        Public Property InstitutionalClients As UserDetails()
+        Public Property DMA_Brokers As String()
+
+    End Class
+
+    ''' <summary>
+    ''' Where and how the program reaches its servers: the server address, the proxy settings and
+    ''' the login key that each request carries. One instance is shared by the whole program.
+    ''' </summary>
+    <Serializable()>
+    Public Class UtilityConnParameters
+
+        Private Shared mobjInstance As UtilityConnParameters
+
+        Public Shared Function GetInstance() As UtilityConnParameters
+            If mobjInstance Is Nothing Then mobjInstance = New UtilityConnParameters
+            Return mobjInstance
+        End Function
+
+        Public Property SERVER As String
+        Public Property UserId As Long
+        Public Property LoginKeyName As String
+        Public Property LoginKeyValue As String
+        Public Property ThickClientParameter As String
+        Public Property ThickClientValue As String
+        Public Property UserSecureHTTP As Boolean
+        Public Property PROXYSERVER As String
+        Public Property PROXYPORT As String
+        Public Property PROXYSOCKSPORT As String
+        Public Property PROXYUSER As String
+        Public Property PROXYPASSWORD As String
+
+    End Class
+End Namespace

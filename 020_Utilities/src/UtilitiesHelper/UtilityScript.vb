@@ -1,0 +1,328 @@
+Imports Finisar.SQLite
+Imports Infrastructure
+
+Namespace UtilitiesHelper
+    ''' <summary>
+    ''' The scripts (contracts) of the masters database: one shared connection to it, and the
+    ''' look-ups the screens make on its contract tables. The table and column names of each
+    ''' exchange and market come from MyContractFieldController; each row becomes an instance of
+    ''' the exchange's contract class.
+    ''' </summary>
+    <Serializable()>
+    Public Class UtilityScript
+
+        <NonSerialized()> Private Shared mobjMastersConnection As SQLiteConnection
+        Private Shared mobjUtilityScript As UtilityScript
+
+        Private mobjSecureServlets As New Hashtable
+        Private mobjFields As MyContractFieldController
+        Private mobjExpiryDates As MyExpiryDatesHash
+        Private mobjSymbols As MySymbols
+
+        ''' <summary>The contract class of each exchange|market that has a contract table.</summary>
+        Private Shared ReadOnly mobjClassNames As New Dictionary(Of String, String) From {
+            {"2|2", "NSEContract"}, {"1|2", "ZALVITROContract"}, {"1|4", "ZALVITROCurrencyContract"},
+            {"5|3", "MCXContract"}, {"5|4", "MCXCurrencyContract"}, {"3|3", "NCDEXContract"},
+            {"4|3", "NMCEContract"}, {"2|4", "NSECurrencyContract"}, {"8|3", "DGCXContract"},
+            {"7|4", "ZALVITROCurrencyContract"}, {"1|6", "SLBContract"}, {"1|8", "DEBTContract"},
+            {"1|9", "DEBTT0Contract"}, {"1|10", "ITPContract"}}
+
+        Private Sub New()
+            InitializeCollections()
+        End Sub
+
+        Public Shared ReadOnly Property GetInstance() As UtilityScript
+            Get
+                If mobjUtilityScript Is Nothing Then mobjUtilityScript = New UtilityScript
+                Return mobjUtilityScript
+            End Get
+        End Property
+
+        ''' <summary>The open connection to the masters database, Nothing before ConnectMasters.</summary>
+        Public Shared Property MastersConnection() As SQLiteConnection
+            Get
+                Return mobjMastersConnection
+            End Get
+            Set(ByVal value As SQLiteConnection)
+                mobjMastersConnection = value
+            End Set
+        End Property
+
+        Public ReadOnly Property SecureServlets() As Hashtable
+            Get
+                Return mobjSecureServlets
+            End Get
+        End Property
+
+        ''' <summary>Opens the masters database (DATABASE_MASTERS under the start-up folder).</summary>
+        Public Function ConnectMasters() As Boolean
+            Try
+                Return LocalDbUtility.OpenDatabase(mobjMastersConnection, Constants.General.DATABASE_MASTERS)
+            Catch ex As Exception
+                Logger.WriteLog("UtilityScript.ConnectMasters: " & ex.Message)
+                Return False
+            End Try
+        End Function
+
+        Public Sub DisConnectMasters()
+            If mobjMastersConnection IsNot Nothing Then
+                mobjMastersConnection.Close()
+                mobjMastersConnection = Nothing
+            End If
+        End Sub
+
+        Public Sub InitializeCollections()
+            mobjFields = New MyContractFieldController
+            mobjExpiryDates = New MyExpiryDatesHash
+            mobjSymbols = New MySymbols
+        End Sub
+
+        ''' <summary>Loads the symbols and expiry dates of one exchange and market.</summary>
+        Public Sub Initialize(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer)
+            mobjSymbols.Add(GetScriptSymbols(pintExchangeId, pintMarketId), pintExchangeId, pintMarketId)
+            mobjExpiryDates.AddExpiryList(FetchScriptLongExpiryDates(CStr(pintExchangeId), CStr(pintMarketId)), _
+                                          FetchScriptExpiryDates(CStr(pintExchangeId), CStr(pintMarketId)), CStr(pintExchangeId), CStr(pintMarketId))
+        End Sub
+
+#Region "Strike and expiry formats"
+
+        ''' <summary>
+        ''' The stored strike of a shown one: multiplied by the market's divisor (the currency
+        ''' divisor for the currency market, else 100). A text that is no number comes back as it is.
+        ''' </summary>
+        Public Shared Function GetActualStrikePrice(ByVal pstrStrikePrice As String, ByVal pintMarketId As Integer) As String
+            Dim ldblStrike As Double
+            If pstrStrikePrice Is Nothing OrElse Not Double.TryParse(pstrStrikePrice.Trim, ldblStrike) Then Return pstrStrikePrice
+            If pintMarketId = Constants.General.MKT_CURRENCY_VALUE Then Return CStr(Math.Round(ldblStrike * Constants.General.Currency_Divisor))
+            Return CStr(Math.Round(ldblStrike * 100))
+        End Function
+
+        Public Shared Function GetFormatedExpiryDate(ByVal pstrDate As String) As String
+            Return ContractBase.GetFormatedExpiryDate(pstrDate)
+        End Function
+
+#End Region
+
+#Region "Look-ups on the contract tables"
+
+        Private Function Fields(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer) As MyContractFieldName
+            If mobjFields Is Nothing Then InitializeCollections()
+            Return mobjFields.GetMyContractFieldNames(pintExchangeId, pintMarketId)
+        End Function
+
+        ''' <summary>A column name of the mapping, or Nothing where the table has no such column.</summary>
+        Private Shared Function Column(ByVal pstrName As String) As String
+            If pstrName Is Nothing Then Return Nothing
+            pstrName = pstrName.Trim
+            If pstrName.Length = 0 OrElse IsNumeric(pstrName) Then Return Nothing
+            Return pstrName
+        End Function
+
+        ''' <summary>
+        ''' Runs a query on the masters database. pobjConditions holds column/value pairs joined
+        ''' by AND; their values are handed on as parameters.
+        ''' </summary>
+        Private Function Query(ByVal pstrSelect As String, ByVal pobjFields As MyContractFieldName, ByVal pstrGroupBy As String, _
+                               ByVal ParamArray pobjConditions() As Object) As DataTable
+            Dim lobjTable As New DataTable
+            If pobjFields Is Nothing OrElse Column(pobjFields.TableName) Is Nothing Then Return lobjTable
+            If mobjMastersConnection Is Nothing AndAlso Not ConnectMasters() Then Return lobjTable
+            Dim lobjWhere As New List(Of String)
+            Using lobjCommand As SQLiteCommand = mobjMastersConnection.CreateCommand()
+                For lintIndex As Integer = 0 To pobjConditions.Length - 2 Step 2
+                    Dim lstrColumn As String = Column(CStr(pobjConditions(lintIndex)))
+                    If lstrColumn Is Nothing OrElse pobjConditions(lintIndex + 1) Is Nothing Then Continue For
+                    Dim lobjParameter As Common.DbParameter = lobjCommand.CreateParameter()
+                    lobjParameter.ParameterName = "@p" & lintIndex
+                    lobjParameter.Value = pobjConditions(lintIndex + 1)
+                    lobjCommand.Parameters.Add(lobjParameter)
+                    lobjWhere.Add(lstrColumn & " = @p" & lintIndex)
+                Next
+                lobjCommand.CommandText = pstrSelect & " FROM " & pobjFields.TableName.Trim & _
+                    If(lobjWhere.Count > 0, " WHERE " & String.Join(" AND ", lobjWhere), "") & _
+                    If(pstrGroupBy Is Nothing, "", " GROUP BY " & pstrGroupBy)
+                SyncLock mobjMastersConnection
+                    Using lobjAdapter As New SQLiteDataAdapter(lobjCommand)
+                        lobjAdapter.Fill(lobjTable)
+                    End Using
+                End SyncLock
+            End Using
+            Return lobjTable
+        End Function
+
+        ''' <summary>The distinct values of one column, in the order of pstrOrderColumn.</summary>
+        Private Function Distinct(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrColumn As String, _
+                                  ByVal pstrOrderColumn As String, ByVal ParamArray pobjConditions() As Object) As String()
+            Dim lobjFields As MyContractFieldName = Fields(pintExchangeId, pintMarketId)
+            If lobjFields Is Nothing OrElse Column(pstrColumn) Is Nothing Then Return New String() {}
+            Dim lobjValues As New List(Of String)
+            Try
+                For Each lobjRow As DataRow In Query("SELECT " & Column(pstrColumn) & ", MIN(" & If(Column(pstrOrderColumn), Column(pstrColumn)) & ") AS SortKey", _
+                                                     lobjFields, Column(pstrColumn), pobjConditions).Select("", "SortKey")
+                    If Not IsDBNull(lobjRow(0)) Then lobjValues.Add(CStr(lobjRow(0)).Trim)
+                Next
+            Catch ex As Exception
+                Logger.WriteLog("UtilityScript.Distinct: " & ex.Message)
+            End Try
+            Return lobjValues.Distinct.ToArray
+        End Function
+
+        ''' <summary>Makes the contract object of a row with the exchange's contract class.</summary>
+        Private Function MakeScript(ByVal pobjRow As DataRow, ByVal pobjFields As MyContractFieldName, _
+                                    ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer) As IScript
+            Dim lstrClass As String = Nothing
+            If Not mobjClassNames.TryGetValue(pintExchangeId & "|" & pintMarketId, lstrClass) Then Return Nothing
+            Dim lobjScript As IScript = IScripFactory.CreateInstance(lstrClass)
+            lobjScript.ExchangeId = pintExchangeId
+            lobjScript.MarketId = pintMarketId
+            For Each lobjProperty As Reflection.PropertyInfo In GetType(MyContractFieldName).GetProperties()
+                Dim lstrColumn As String = Column(TryCast(lobjProperty.GetValue(pobjFields, Nothing), String))
+                If lstrColumn Is Nothing OrElse lobjProperty.Name = "TableName" OrElse Not pobjRow.Table.Columns.Contains(lstrColumn) Then Continue For
+                If IsDBNull(pobjRow(lstrColumn)) Then Continue For
+                Dim lobjTarget As Reflection.PropertyInfo = lobjScript.GetType.GetProperty(lobjProperty.Name, _
+                    Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase Or Reflection.BindingFlags.DeclaredOnly)
+                Dim lobjType As Type = lobjScript.GetType
+                While lobjTarget Is Nothing AndAlso lobjType.BaseType IsNot Nothing
+                    lobjType = lobjType.BaseType
+                    lobjTarget = lobjType.GetProperty(lobjProperty.Name, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or _
+                                                      Reflection.BindingFlags.IgnoreCase Or Reflection.BindingFlags.DeclaredOnly)
+                End While
+                If lobjTarget IsNot Nothing AndAlso lobjTarget.CanWrite Then
+                    lobjTarget.SetValue(lobjScript, Convert.ChangeType(pobjRow(lstrColumn), lobjTarget.PropertyType), Nothing)
+                End If
+            Next
+            Return lobjScript
+        End Function
+
+        ''' <summary>The script of an exchange and market with the given token, else Nothing.</summary>
+        Public Function GetScript(ByVal pintExchangeId As Integer, ByVal plngToken As Long, ByVal pintMarketId As Integer) As IScript
+            Dim lobjFields As MyContractFieldName = Fields(pintExchangeId, pintMarketId)
+            If lobjFields Is Nothing Then Return Nothing
+            Try
+                Dim lobjTable As DataTable = Query("SELECT *", lobjFields, Nothing, lobjFields.Token, plngToken)
+                If lobjTable.Rows.Count = 0 Then Return Nothing
+                Return MakeScript(lobjTable.Rows(0), lobjFields, pintExchangeId, pintMarketId)
+            Catch ex As Exception
+                Logger.WriteLog("UtilityScript.GetScript: " & ex.Message)
+                Return Nothing
+            End Try
+        End Function
+
+        ''' <summary>
+        ''' The script of an exchange and market with the given symbol, instrument, expiry (the
+        ''' stored number), strike (stored), option type and series; an empty part is not compared.
+        ''' </summary>
+        Public Function GetScript(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrSymbol As String, _
+                                  ByVal pstrInstrumentName As String, ByVal pstrExpiryDate As String, ByVal pstrStrikePrice As String, _
+                                  ByVal pstrOptionType As String, Optional ByVal pstrSeries As String = "") As IScript
+            Dim lobjFields As MyContractFieldName = Fields(pintExchangeId, pintMarketId)
+            If lobjFields Is Nothing Then Return Nothing
+            Try
+                Dim lobjTable As DataTable = Query("SELECT *", lobjFields, Nothing, _
+                    lobjFields.Symbol, NullIfEmpty(pstrSymbol), lobjFields.InstrumentName, NullIfEmpty(pstrInstrumentName), _
+                    lobjFields.ExpiryDate, NullIfEmpty(pstrExpiryDate), lobjFields.StrikePrice, NullIfEmpty(pstrStrikePrice), _
+                    lobjFields.OptionType, NullIfEmpty(pstrOptionType), lobjFields.Series, NullIfEmpty(pstrSeries))
+                If lobjTable.Rows.Count = 0 Then Return Nothing
+                Return MakeScript(lobjTable.Rows(0), lobjFields, pintExchangeId, pintMarketId)
+            Catch ex As Exception
+                Logger.WriteLog("UtilityScript.GetScript: " & ex.Message)
+                Return Nothing
+            End Try
+        End Function
+
+        Private Shared Function NullIfEmpty(ByVal pstrValue As String) As Object
+            If pstrValue Is Nothing OrElse pstrValue.Trim.Length = 0 Then Return Nothing
+            Return pstrValue.Trim
+        End Function
+
+        Public Function GetScriptByToken(ByVal pintExchangeId As Integer, ByVal plngToken As Long, ByVal pintMarketId As Integer, _
+                                         Optional ByVal pblnAddToCollection As Boolean = True) As IScript
+            Return GetScript(pintExchangeId, plngToken, pintMarketId)
+        End Function
+
+        ''' <summary>True when a script with these parts exists.</summary>
+        Public Function ValidateScript(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrInstrumentName As String, _
+                                       ByVal pstrExpiryDate As String, ByVal pstrStrikePrice As String, ByVal pstrOptionType As String, _
+                                       ByVal pstrSymbol As String, Optional ByVal pstrSeries As String = "") As Boolean
+            Return GetScript(pintExchangeId, pintMarketId, pstrSymbol, pstrInstrumentName, pstrExpiryDate, pstrStrikePrice, pstrOptionType, pstrSeries) IsNot Nothing
+        End Function
+
+        ''' <summary>
+        ''' The symbols of an exchange and market; a non-empty instrument name or series narrows
+        ''' them. The further arguments of the callers change nothing here.
+        ''' </summary>
+        Public Function GetScriptSymbols(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, _
+                                         Optional ByVal pstrInstrumentName As String = "", Optional ByVal pstrSeries As String = "", _
+                                         Optional ByVal pblnFirst As Boolean = False, Optional ByVal pblnSecond As Boolean = False, _
+                                         Optional ByVal pstrThird As String = "", Optional ByVal pstrFourth As String = "") As String()
+            Dim lobjFields As MyContractFieldName = Fields(pintExchangeId, pintMarketId)
+            If lobjFields Is Nothing Then Return New String() {}
+            Return Distinct(pintExchangeId, pintMarketId, lobjFields.Symbol, lobjFields.Symbol, _
+                            lobjFields.InstrumentName, NullIfEmpty(pstrInstrumentName), lobjFields.Series, NullIfEmpty(pstrSeries))
+        End Function
+
+        Public Function FetchInstrumentNames(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, Optional ByVal pintUnused As Integer = 0) As String()
+            Dim lobjFields As MyContractFieldName = Fields(pintExchangeId, pintMarketId)
+            If lobjFields Is Nothing Then Return New String() {}
+            Return Distinct(pintExchangeId, pintMarketId, lobjFields.InstrumentName, lobjFields.InstrumentName)
+        End Function
+
+        ''' <summary>The shown expiry dates of an exchange and market, earliest first.</summary>
+        Public Function FetchScriptExpiryDates(ByVal pstrExchangeId As String, ByVal pstrMarketId As String) As String()
+            Dim lobjFields As MyContractFieldName = Fields(CInt(Val(pstrExchangeId)), CInt(Val(pstrMarketId)))
+            If lobjFields Is Nothing Then Return New String() {}
+            Return Distinct(CInt(Val(pstrExchangeId)), CInt(Val(pstrMarketId)), lobjFields.DisplayExpiryDate, lobjFields.ExpiryDate)
+        End Function
+
+        ''' <summary>The stored expiry dates of an exchange and market, earliest first.</summary>
+        Public Function FetchScriptLongExpiryDates(ByVal pstrExchangeId As String, ByVal pstrMarketId As String) As String()
+            Dim lobjFields As MyContractFieldName = Fields(CInt(Val(pstrExchangeId)), CInt(Val(pstrMarketId)))
+            If lobjFields Is Nothing Then Return New String() {}
+            Return Distinct(CInt(Val(pstrExchangeId)), CInt(Val(pstrMarketId)), lobjFields.ExpiryDate, lobjFields.ExpiryDate)
+        End Function
+
+        ''' <summary>The shown expiry dates of one symbol and instrument, earliest first.</summary>
+        Public Function GetExpiryDates(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrSymbol As String, _
+                                       ByVal pstrInstrumentName As String, Optional ByVal pblnFirst As Boolean = False, _
+                                       Optional ByVal pblnSecond As Boolean = False) As String()
+            Dim lobjFields As MyContractFieldName = Fields(pintExchangeId, pintMarketId)
+            If lobjFields Is Nothing Then Return New String() {}
+            Return Distinct(pintExchangeId, pintMarketId, lobjFields.DisplayExpiryDate, lobjFields.ExpiryDate, _
+                            lobjFields.Symbol, NullIfEmpty(pstrSymbol), lobjFields.InstrumentName, NullIfEmpty(pstrInstrumentName))
+        End Function
+
+        ''' <summary>The shown strike prices of one symbol, instrument and shown expiry date.</summary>
+        Public Function GetStrikePrices(ByVal pintExchangeId As Integer, ByVal pstrSymbol As String, ByVal pstrInstrumentName As String, _
+                                        ByVal pstrExpiryDate As String, ByVal pintMarketId As Integer, Optional ByVal pblnUnused As Boolean = False) As String()
+            Dim lobjFields As MyContractFieldName = Fields(pintExchangeId, pintMarketId)
+            If lobjFields Is Nothing Then Return New String() {}
+            Return (From lstrStrike In Distinct(pintExchangeId, pintMarketId, lobjFields.StrikePrice, lobjFields.StrikePrice, _
+                        lobjFields.Symbol, NullIfEmpty(pstrSymbol), lobjFields.InstrumentName, NullIfEmpty(pstrInstrumentName), _
+                        lobjFields.DisplayExpiryDate, NullIfEmpty(pstrExpiryDate))
+                    Select ContractBase.GetDisplayStrikePrice(CStr(pintMarketId), lstrStrike)).ToArray
+        End Function
+
+        ''' <summary>The stored expiry date of a shown one, 0 when there is none.</summary>
+        Public Function GetLongExpiryDateForScript(ByVal pintExchangeId As Integer, ByVal pstrExpiryDate As String, ByVal pintMarketId As Integer) As Long
+            Dim lobjFields As MyContractFieldName = Fields(pintExchangeId, pintMarketId)
+            If lobjFields Is Nothing OrElse String.IsNullOrEmpty(pstrExpiryDate) Then Return 0
+            Dim lstrDates() As String = Distinct(pintExchangeId, pintMarketId, lobjFields.ExpiryDate, lobjFields.ExpiryDate, _
+                                                 lobjFields.DisplayExpiryDate, pstrExpiryDate.Trim)
+            If lstrDates.Length = 0 Then Return 0
+            Return CLng(Val(lstrDates(0)))
+        End Function
+
+        ''' <summary>The shown expiry date of a stored one, an empty text when there is none.</summary>
+        Public Function GetStringExpiryDate(ByVal pintExchangeId As Integer, ByVal plngExpiryDate As Long, ByVal pintMarketId As Integer) As String
+            Dim lobjFields As MyContractFieldName = Fields(pintExchangeId, pintMarketId)
+            If lobjFields Is Nothing Then Return String.Empty
+            Dim lstrDates() As String = Distinct(pintExchangeId, pintMarketId, lobjFields.DisplayExpiryDate, lobjFields.DisplayExpiryDate, _
+                                                 lobjFields.ExpiryDate, plngExpiryDate)
+            If lstrDates.Length = 0 Then Return String.Empty
+            Return lstrDates(0)
+        End Function
+
+#End Region
+
+    End Class
+End Namespace

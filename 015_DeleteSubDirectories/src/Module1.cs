@@ -17,10 +17,9 @@ namespace DeleteSubDirectories {
 
                     string[] Directories = System.IO.Directory.GetDirectories(COntents);
                     for (int I = 0; I <= Directories.Length - 1; I++) {
-                        // Subfolder name is the path with the "folder\" prefix stripped, then
-                        // uppercased, so the kept-folder check ignores case and surrounding
-                        // spaces.
-                        string FolderName = Directories[I].Replace(COntents + "\\", "").Trim().ToUpper();
+                        // Subfolder name is the last part of the path, uppercased, so the kept-folder
+                        // check ignores case and surrounding spaces.
+                        string FolderName = System.IO.Path.GetFileName(Directories[I]).Trim().ToUpper();
 
                         if (FolderName != "ChartsData".ToUpper() && FolderName != "Downloads".ToUpper()) {
                             try {

@@ -444,6 +444,8 @@ namespace NetworkCheck
             catch (Exception ex)
             {
                 richTextBox2.AppendText("cmdping test OP" + ex.Message + "\n");
+                // Where ping.exe cannot be started (Mono), the chain goes on to the next test.
+                tracert(urlping);
             }
         }
 
@@ -511,6 +513,8 @@ namespace NetworkCheck
             catch (Exception ex)
             {
                 richTextBox2.AppendText("cmdping test OP" + ex.Message + "\n");
+                // Where tracert.exe cannot be started (Mono), the port tests run at once.
+                telneturl();
             }
         }
         private void processTraceRt_ErrorDataReceived(object sender, DataReceivedEventArgs e)

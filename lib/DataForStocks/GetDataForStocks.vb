@@ -1,0 +1,115 @@
+Imports System.Threading
+Imports HTTPRequestHelper
+
+Namespace DataForStocks
+
+    ''' <summary>
+    ''' The one object through which the libraries ask the application server for data. It holds the
+    ''' program's connection parameters (its Utilities.UtilitiesHelper.UtilityConnParameters: SERVER,
+    ''' the proxy, the login key and the thick-client pair, UserId) and posts each request through
+    ''' HTTPHelper, putting the login key and the thick-client pair in the last two slots of the
+    ''' caller's arrays. A failed request returns "1|message|0".
+    ''' </summary>
+    Public Class GetDataForStocks
+        Implements IDisposable
+
+        ''' <summary>Raised while a request waits for its reply, so that the window can repaint.</summary>
+        Public Shared Event ForceDoEvent()
+
+        ''' <summary>Milliseconds; 0 keeps the default.</summary>
+        Public Shared HttpTimeOut As Integer
+        Public Shared Use_SecureConnection As Boolean
+
+        Private Shared mobjInstance As GetDataForStocks
+
+        ''' <summary>The program's connection parameters (UtilityConnParameters).</summary>
+        Public ConnectionParameters As Object
+        ''' <summary>The servlets always asked for over https.</summary>
+        Public SecureServletList As Object
+
+        Public Shared Function GetInstance() As GetDataForStocks
+            If mobjInstance Is Nothing Then mobjInstance = New GetDataForStocks()
+            Return mobjInstance
+        End Function
+
+        Public Sub InitializeGetDataForStock(ByVal pobjConnectionParameters As Object, ByVal pobjSecureServlets As Object)
+            ConnectionParameters = pobjConnectionParameters
+            SecureServletList = pobjSecureServlets
+        End Sub
+
+        Public ReadOnly Property UserId() As Long
+            Get
+                If ConnectionParameters Is Nothing Then Return 0
+                Return CLng(Val(ConnectionParameters.UserId))
+            End Get
+        End Property
+
+        Public Function GetDataFromServer(ByVal pstrServlet As String, ByVal pstrParameters() As String, ByVal pstrValues() As String, _
+                                          Optional ByVal pblnSecure As Boolean = False, _
+                                          Optional ByVal pobjDelegate As [Delegate] = Nothing, _
+                                          Optional ByVal pblnIsOrderBook As Boolean = False, Optional ByVal pstrOrderNumber As String = "") As String
+            If pstrParameters.Length <> pstrValues.Length Then Return "1|Parameter size mismatch|0"
+
+            Dim lobjHelper As New HTTPHelper()
+            lobjHelper.Method = "Post"
+            lobjHelper.TimeOut = HttpTimeOut
+            If Not ConnectionParameters.PROXYSERVER Is Nothing AndAlso CStr(ConnectionParameters.PROXYSERVER) <> "" Then
+                lobjHelper.ProxyServer = ConnectionParameters.PROXYSERVER
+                lobjHelper.ProxyPort = ConnectionParameters.PROXYPORT
+                If Not ConnectionParameters.PROXYUSER Is Nothing AndAlso CStr(ConnectionParameters.PROXYUSER) <> "" Then
+                    lobjHelper.ProxyUserId = ConnectionParameters.PROXYUSER
+                    lobjHelper.ProxyUserPassword = ConnectionParameters.PROXYPASSWORD
+                End If
+            End If
+            If pblnSecure OrElse Use_SecureConnection OrElse (SecureServletList IsNot Nothing AndAlso SecureServletList.Contains(pstrServlet)) Then
+                lobjHelper.Protocol = "https://"
+            Else
+                lobjHelper.Protocol = "http://"
+            End If
+            lobjHelper.Server = ConnectionParameters.SERVER
+            lobjHelper.Servlet = pstrServlet
+            lobjHelper.OrderNumberForCancel = pstrOrderNumber
+            lobjHelper.isOrderBook = pblnIsOrderBook
+
+            pstrParameters(pstrParameters.Length - 1) = ConnectionParameters.ThickClientParameter
+            pstrValues(pstrValues.Length - 1) = ConnectionParameters.ThickClientValue
+            pstrParameters(pstrParameters.Length - 2) = ConnectionParameters.LoginKeyName
+            pstrValues(pstrValues.Length - 2) = If(ConnectionParameters.LoginKeyValue, "")
+            lobjHelper.setValues(pstrParameters, pstrValues)
+
+            If pobjDelegate IsNot Nothing Then
+                If pblnIsOrderBook Then
+                    AddHandler lobjHelper.OnHTTPOrderResponseCompleted, CType(pobjDelegate, HTTPHelper.ResponseReturnedForOrder)
+                Else
+                    AddHandler lobjHelper.OnHTTPResponseCompleted, CType(pobjDelegate, HTTPHelper.ResponseReturned)
+                End If
+                lobjHelper.sendThread()
+                Return ""
+            End If
+
+            ' The reply is awaited on a worker thread while the waiting window keeps repainting.
+            Dim lstrReply As String = Nothing
+            Dim lobjWorker As New Thread(Sub()
+                                             Try
+                                                 lstrReply = lobjHelper.send()
+                                             Catch ex As Exception
+                                                 If UCase(ex.Message).IndexOf("CONNECTION WAS CLOSED") > -1 Then
+                                                     lstrReply = "1|Connection with Server broken|0"
+                                                 Else
+                                                     lstrReply = "1|" & ex.Message & "|0"
+                                                 End If
+                                             End Try
+                                         End Sub)
+            lobjWorker.IsBackground = True
+            lobjWorker.Start()
+            While Not lobjWorker.Join(50)
+                RaiseEvent ForceDoEvent()
+            End While
+            Return lstrReply
+        End Function
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+        End Sub
+    End Class
+
+End Namespace

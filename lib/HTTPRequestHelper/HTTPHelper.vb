@@ -15,7 +15,7 @@ Namespace HTTPRequestHelper
     ''' OnHTTPResponseCompleted handlers, or to OnHTTPOrderResponseCompleted with the order number
     ''' for an order-book request.
     ''' </summary>
-    Public Class HTTPHelper
+    Partial Public Class HTTPHelper
         Public Delegate Sub ResponseReturned(ByVal pstrResponse As String)
         Public Delegate Sub ResponseReturnedForOrder(ByVal pstrResponse As String, ByVal pstrOrderNumber As String)
 
@@ -30,7 +30,7 @@ Namespace HTTPRequestHelper
 
         ''' <summary>The server of the last request made, for the pages that link to it.</summary>
         Public Shared ServerCurrent As String = String.Empty
-        ''' <summary>When set, every request and reply is written to the log.</summary>
+        ''' <summary>When set, every request and reply is kept in Request and Response.</summary>
         Public Shared LogHttpSendReceive As Boolean
 
         Public Protocol As String = "http://"
@@ -49,6 +49,8 @@ Namespace HTTPRequestHelper
 
         Private mstrServer As String = String.Empty
         Private mstrPostData As String = String.Empty
+        Private mobjKeys As New ArrayList()
+        Private mobjValues As New ArrayList()
 
         Public Property Server() As String
             Get
@@ -69,6 +71,8 @@ Namespace HTTPRequestHelper
         ''' <summary>The request's keys and values, pair by pair.</summary>
         Public Sub setValues(ByVal pstrKeys() As String, ByVal pstrValues() As String)
             Dim lsbData As New StringBuilder()
+            mobjKeys.Clear()
+            mobjValues.Clear()
             For lintIndex As Integer = 0 To pstrKeys.Length - 1
                 AppendPair(lsbData, pstrKeys(lintIndex), pstrValues(lintIndex))
             Next
@@ -78,6 +82,8 @@ Namespace HTTPRequestHelper
         ''' <summary>The request's keys, each with an array of values sent under the same key.</summary>
         Public Sub setValues(ByVal pobjParameters As Hashtable)
             Dim lsbData As New StringBuilder()
+            mobjKeys.Clear()
+            mobjValues.Clear()
             For Each lobjEntry As DictionaryEntry In pobjParameters
                 For Each lstrValue As String In CType(lobjEntry.Value, String())
                     AppendPair(lsbData, CStr(lobjEntry.Key), lstrValue)
@@ -86,8 +92,10 @@ Namespace HTTPRequestHelper
             mstrPostData = lsbData.ToString()
         End Sub
 
-        Private Shared Sub AppendPair(ByVal psbData As StringBuilder, ByVal pstrKey As String, ByVal pstrValue As String)
+        Private Sub AppendPair(ByVal psbData As StringBuilder, ByVal pstrKey As String, ByVal pstrValue As String)
             If psbData.Length > 0 Then psbData.Append("&"c)
+            mobjKeys.Add(pstrKey)
+            mobjValues.Add(pstrValue)
             psbData.Append(Uri.EscapeDataString(If(pstrKey, String.Empty))).Append("="c).Append(Uri.EscapeDataString(If(pstrValue, String.Empty)))
         End Sub
 
@@ -114,11 +122,13 @@ Namespace HTTPRequestHelper
             Using lobjStream As Stream = lobjRequest.GetRequestStream()
                 lobjStream.Write(lbytData, 0, lbytData.Length)
             End Using
+            Dim lintRequestId As Integer
+            If LogHttpSendReceive Then lintRequestId = LogRequest(mobjKeys, mobjValues)
             Dim lstrReply As String
             Using lobjResponse As WebResponse = lobjRequest.GetResponse(), lobjReader As New StreamReader(lobjResponse.GetResponseStream(), Encoding.UTF8)
                 lstrReply = lobjReader.ReadToEnd()
             End Using
-            If LogHttpSendReceive Then Infrastructure.Logger.WriteLog(URL & "?" & mstrPostData & " => " & lstrReply)
+            If LogHttpSendReceive Then LogResponse(lintRequestId, lstrReply)
             Return lstrReply
         End Function
 

@@ -26,7 +26,8 @@ Public Class HTTPHelperTests
         Return lobjHelper
     End Function
 
-    ' The request goes to Protocol + Server + Servlet as a form post, and send returns the reply.
+    ' The request goes to Protocol + Server + Servlet as a form post, and send returns the reply;
+    ' with logging on, the request and its reply are kept for the request/response log window.
     <Fact>
     Public Sub SendPostsTheValuesToTheServletAndReturnsTheReply()
         Dim lintPort As Integer = FreePort()
@@ -44,12 +45,17 @@ Public Class HTTPHelperTests
                                      End Sub)
         lobjServer.Start()
         Try
+            HTTPHelper.LogHttpSendReceive = True
             Dim lstrReply As String = NewHelper(lintPort).send()
+            HTTPHelper.LogHttpSendReceive = False
             lobjServer.Join(10000)
             Assert.Equal("0|Login ok~USER1|KEY42", lstrReply)
             Assert.Equal("/LoginServlet", lstrPath)
             Assert.Equal("LoginId=USER1&Password=a%26b%20c&LoginKey=&ThickClient=Y", lstrBody)
             Assert.Equal("127.0.0.1:" & lintPort, HTTPHelper.ServerCurrent)
+            Dim lobjLogged As MyRequest = CType(HTTPHelper.Request.RequestOnServletName("/LoginServlet")(0), MyRequest)
+            Assert.Equal("a&b c", lobjLogged.ParameterValues(1))
+            Assert.Equal(lstrReply, CType(HTTPHelper.Response(lobjLogged.RequestId), MyResponse).ResultString)
         Finally
             lobjListener.Close()
         End Try

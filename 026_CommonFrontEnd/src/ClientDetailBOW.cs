@@ -1,7 +1,6 @@
 namespace CommonFrontEnd
 {
     using CommonFrontEnd.Common;
-    using CommonFrontEnd.Helpers;
     using CommonFrontEnd.Model;
     using CommonFrontEnd.Model.Profiling;
     using CommonFrontEnd.SharedMemories;

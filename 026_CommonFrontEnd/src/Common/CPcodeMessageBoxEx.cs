@@ -9,11 +9,9 @@ using System.Windows.Input;
 using System.Windows.Media;
 using System.Windows.Media.Imaging;
 using System.Windows.Interop;
-using b = GlobalCommon.b;
 using System.Windows.Media;
 using CommonFrontEnd.ViewModel;
 using CommonFrontEnd.Common;
-using CommonFunctions;
 
 namespace CommonFrontEnd.Common
 {

@@ -2,7 +2,6 @@ using System;
 using System.Linq;
 using System.Text.RegularExpressions;
 using System.Windows;
-using CommonFrontEnd.Enumerations.Order;
 using CommonFrontEnd.Global;
 using CommonFrontEnd.Model.Order;
 using CommonFrontEnd.SharedMemories;

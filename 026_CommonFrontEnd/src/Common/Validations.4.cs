@@ -1,7 +1,4 @@
 using CommonFrontEnd.Model.Auction;
-using CommonFrontEnd.Service.Response.TouchLine;
-using CommonFrontEnd.SocketIO;
-using CommonFrontEnd.ViewModel.MarketWatch;
 using CommonFrontEnd.ViewModel.Order;
 using System;
 using System.Linq;

@@ -2,7 +2,6 @@ using System;
 using System.Linq;
 
 using System.Windows;
-using CommonFrontEnd.Enumerations;
 
 using CommonFrontEnd.ViewModel;
 

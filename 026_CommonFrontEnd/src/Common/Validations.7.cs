@@ -1,6 +1,5 @@
 using CommonFrontEnd.Global;
 using CommonFrontEnd.Model;
-using CommonFrontEnd.Model.Common;
 using CommonFrontEnd.Model.Order;
 using CommonFrontEnd.SharedMemories;
 using CommonFrontEnd.ViewModel.Profiling;
@@ -9,9 +8,6 @@ using System.Collections.Generic;
 using System.Linq;
 using System.Windows;
 using System.Windows.Controls;
-using static CommonFrontEnd.Global.CommonFunctions;
-using static CommonFrontEnd.Global.Enumerations.Order;
-using static CommonFrontEnd.Main.MainWindow;
 using static CommonFrontEnd.SharedMemories.Limit;
 using static CommonFrontEnd.SharedMemories.MasterSharedMemory;
 

@@ -1,4 +1,3 @@
-using CommonFrontEnd.Enumerations.Order;
 using CommonFrontEnd.Model.Auction;
 using CommonFrontEnd.Global;
 using CommonFrontEnd.Model.Order;
@@ -11,7 +10,6 @@ using System.Linq;
 using CommonFrontEnd.View.Order;
 using CommonFrontEnd.ViewModel.Profiling;
 using System.Collections.Generic;
-using CommonFrontEnd.Master.GETMasters;
 
 namespace CommonFrontEnd.Common
 {

@@ -1,4 +1,3 @@
-using BusinessFrontEndDesktopClient.ViewModel;
 using System;
 using System.Linq;
 using System.Windows;
@@ -8,7 +7,6 @@ using CommonFrontEnd.Common;
 using CommonFrontEnd.Model.Order;
 using CommonFrontEnd.SharedMemories;
 using CommonFrontEnd.ViewModel;
-using Enumerations.Order;
 
 
 namespace CommonFrontEnd.Common

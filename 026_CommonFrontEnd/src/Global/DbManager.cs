@@ -1,8 +1,6 @@
 using CommonFrontEnd.Common;
 using CommonFrontEnd.Model;
 using System.Data.SQLite;
-using static CommonFrontEnd.Logger;
-using static CommonFrontEnd.Model.ProjectErrorTableENum;
 
 namespace CommonFrontEnd.Global
 {

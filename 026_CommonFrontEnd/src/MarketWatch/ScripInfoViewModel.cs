@@ -1,7 +1,5 @@
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Common.Enumerations.Order;
-using CommonFrontEnd.Interfaces;
-using CommonFrontEnd.Interfaces.Order;
+using static CommonFrontEnd.Common.Enumerations.Order;
 using CommonFrontEnd.SharedMemories;
 using System;
 using System.Linq;

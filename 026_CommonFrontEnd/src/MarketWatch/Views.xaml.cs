@@ -4,7 +4,6 @@ using System.Linq;
 using System.Text;
 using System.Windows;
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Helper;
 using System.Net.Sockets;
 using System.Windows.Controls;
 using CommonFrontEnd.ViewModel;

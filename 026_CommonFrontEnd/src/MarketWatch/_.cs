@@ -1,6 +1,6 @@
 using System;
 using System.Linq;
-using CommonFrontEnd.Common.Enumerations;
+using static CommonFrontEnd.Common.Enumerations;
 using CommonFrontEnd.Common;
 using CommonFrontEnd.SharedMemories;
 using SocketConnection;

@@ -9,12 +9,9 @@ using CommonFrontEnd.SharedMemories;
 using CommonFrontEnd.Common;
 using System.Data;
 using CommonFrontEnd.ViewModel;
-using CommonFrontEnd.Common.Enumerations;
-using CommonFrontEnd.Common.Enumerations.Order;
+using static CommonFrontEnd.Common.Enumerations;
+using static CommonFrontEnd.Common.Enumerations.Order;
 using CommonFrontEnd.Global;
-using CommonFrontEnd.Common.Windows;
-using CommonFrontEnd.Common.Interfaces;
-using static CommonFrontEnd.Global.UtilityOrderDetails;
 
 namespace MarketWatch
 {

@@ -1,6 +1,5 @@
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Common.Enumerations.Order;
-using CommonFrontEnd.Common.Managers;
+using static CommonFrontEnd.Common.Enumerations.Order;
 using CommonFrontEnd.Global;
 using CommonFrontEnd.Model;
 using CommonFrontEnd.View;
@@ -12,10 +11,9 @@ using System.Linq;
 using System.Windows;
 using System.Windows.Baml2006;
 using System.Windows.Media;
-using CommonFrontEnd.Common.Enumerations;
+using static CommonFrontEnd.Common.Enumerations;
 using CommonFrontEnd.Common.Enumerations.Global;
 using Utilities;
-using CommonFrontEnd.Common.Parsers;
 using SharedMemories = CommonFrontEnd.SharedMemories;
 
 namespace NextGenOrderEntry

@@ -3,7 +3,6 @@ using CommonFrontEnd.Common;
 using CommonFrontEnd.Model;
 using CommonFrontEnd.Model.ETIMessageStructure;
 using CommonFrontEnd.SharedMemories;
-using CommonFrontEnd.ViewModel.Message;
 
 namespace CommonFrontEnd.Processor
 {

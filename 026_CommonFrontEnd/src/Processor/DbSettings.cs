@@ -1,5 +1,4 @@
 using System.Data.SQLite;
-using static CommonFrontEnd.Logger;
 
 namespace CommonFrontEnd.Processor
 {

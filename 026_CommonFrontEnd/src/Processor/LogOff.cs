@@ -6,7 +6,6 @@ namespace CommonFrontEnd.Processor
     using CommonFrontEnd.Model.ETIMessageStructure;
     using CommonFrontEnd.SharedMemories;
     using CommonFrontEnd.ViewModel;
-    using CommonFrontEnd.ViewModel.Message;
     using System;
 
     ///<summary>

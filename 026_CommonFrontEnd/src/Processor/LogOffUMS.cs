@@ -5,7 +5,6 @@ namespace CommonFrontEnd.Processor
     using CommonFrontEnd.Model.ETIMessageStructure;
     using CommonFrontEnd.SharedMemories;
     using CommonFrontEnd.ViewModel;
-    using CommonFrontEnd.ViewModel.Message;
 
     /// <summary>
     /// Handles a forced sign-off pushed for the institutional link.

@@ -8,7 +8,6 @@ namespace CommonFrontEnd.Processor
     using CommonFrontEnd.View.Mobile;
     using CommonFrontEnd.ViewModel;
     using CommonFrontEnd.ViewModel.DigitalClock;
-    using CommonFrontEnd.ViewModel.Message;
     using CommonFrontEnd.ViewModel.OTP;
     using System;
     using System.Windows;

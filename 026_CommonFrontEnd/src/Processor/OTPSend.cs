@@ -7,7 +7,6 @@ namespace CommonFrontEnd.Processor
     using CommonFrontEnd.SharedMemories;
     using CommonFrontEnd.View.Mobile;
     using CommonFrontEnd.ViewModel;
-    using CommonFrontEnd.ViewModel.Message;
     using CommonFrontEnd.ViewModel.OTP;
     using System;
     using System.Linq;

@@ -1,4 +1,3 @@
-using MasterDll;
 
 namespace CommonFrontEnd.SharedMemories
 {

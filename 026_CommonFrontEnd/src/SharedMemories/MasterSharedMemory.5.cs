@@ -1,12 +1,9 @@
 using CommonFrontEnd.Common;
 using CommonFrontEnd.Model.Admin;
 using CommonFrontEnd.Model.CorporateAction;
-using CommonFrontEnd.Model.EOW;
-using CommonFrontEnd.Model.Message;
 using CommonFrontEnd.Model.Order;
 using CommonFrontEnd.Model.Profiling;
 using CommonFrontEnd.ViewModel;
-using Enums;
 using System;
 using System.Collections.Concurrent;
 using System.Collections.Generic;

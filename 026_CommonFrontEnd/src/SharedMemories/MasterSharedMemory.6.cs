@@ -1,9 +1,5 @@
 using CommonFrontEnd.Common;
 using CommonFrontEnd.ViewModel;
-using MultiLeg_MW;
-using MultiLegRptMgmt;
-using MultiLegRptResponse;
-using SQLite.NET;
 using System;
 using System.Collections.Concurrent;
 using System.Collections.Generic;
@@ -12,7 +8,6 @@ using System.Data.SQLite;
 using System.IO;
 using System.Linq;
 using System.Windows;
-using MWConstants = CommonFrontEnd.Common.Constants.Constants;
 
 namespace CommonFrontEnd.SharedMemories
 {

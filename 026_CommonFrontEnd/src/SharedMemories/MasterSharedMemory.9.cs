@@ -9,12 +9,9 @@ using System.Collections.Generic;
 using System.Collections.Concurrent;
 using System.Collections.ObjectModel;
 
-using CryptoMessage;
 using CommonDialog;
-using MarketWatch.ExchangeDefaultColumns;
 using CommonFrontEnd.Common;
 using static CommonFrontEnd.Common.CommonFunctions;
-using static CommonFrontEnd.Common.GeneralFunctions;
 
 namespace CommonFrontEnd.SharedMemories
 {

@@ -1,11 +1,9 @@
 using CommonFrontEnd.Common;
 using CommonFrontEnd.Controller;
-using CommonFrontEnd.Data;
 using CommonFrontEnd.Global;
 using CommonFrontEnd.Model.CorporateAction;
 using CommonFrontEnd.Model.ETIMessageStructure;
 using CommonFrontEnd.Model.Trade;
-using CommonFrontEnd.MVVMBase;
 using CommonFrontEnd.Processor.Auction;
 using CommonFrontEnd.Processor.Trade;
 using CommonFrontEnd.View.Auction;

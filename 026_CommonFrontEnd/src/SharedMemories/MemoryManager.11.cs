@@ -1,18 +1,11 @@
 namespace CommonFrontEnd.SharedMemories
 {
     using CommonFrontEnd.Common;
-    using CommonFrontEnd.ControllerModel.SenderControllerModel;
     using CommonFrontEnd.Model;
     using CommonFrontEnd.Model.Trade;
-    using MessageHandling;
     using Model;
     using Model.Auction;
-    using Model.Nnf;
-    using Model.ProcessedDataModels;
-    using PageFeaturesModel;
     using RecordSplitter;
-    using RequestResponseIds.Response;
-    using Servers;
     using System;
     using System.Collections.Generic;
     using System.Collections.Concurrent;

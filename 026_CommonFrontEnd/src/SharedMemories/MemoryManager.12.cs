@@ -1,6 +1,4 @@
 using CommonFrontEnd.Common;
-using CommonFrontEnd.ControllerModel;
-using CommonFrontEnd.DAO;
 using CommonFrontEnd.Global;
 using CommonFrontEnd.Model;
 using CommonFrontEnd.Model.Auction;
@@ -8,7 +6,6 @@ using CommonFrontEnd.Model.ETIMessageStructure;
 using CommonFrontEnd.Model.Institution;
 using CommonFrontEnd.Model.OtherMessageStructure;
 using CommonFrontEnd.Model.Order;
-using CommonFrontEnd.Model.SurveillenceStructure;
 using CommonFrontEnd.Model.Trade;
 using CommonFrontEnd.Processor.INST;
 using CommonFrontEnd.ViewModel;

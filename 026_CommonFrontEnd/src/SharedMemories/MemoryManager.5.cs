@@ -1,7 +1,6 @@
-using CommonFrontEnd.NetworkConnectivity;
 using CommonFrontEnd.ViewModel;
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Common.Enumerations;
+using static CommonFrontEnd.Common.Enumerations;
 using System.Collections.Generic;
 using System;
 using System.Data.SQLite;

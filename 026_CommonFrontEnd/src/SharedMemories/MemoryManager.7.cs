@@ -3,18 +3,13 @@ using System.Collections.Generic;
 using System.Linq;
 using System.Windows;
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Common.Enumerations;
+using static CommonFrontEnd.Common.Enumerations;
 using CommonFrontEnd.Model.ETIMessageStructure;
 using CommonFrontEnd.Model.Institution;
 using CommonFrontEnd.Processor.BOW;
 using CommonFrontEnd.View.Institution;
 using CommonFrontEnd.ViewModel;
 using CommonFrontEnd.ViewModel.Institution;
-using 슥.비.숲;
-using 슥.싊;
-using 슥.싏.싚.쌉;
-using 슥.쌒;
-using 슥.쌓;
 namespace CommonFrontEnd.SharedMemories
 {
     public static partial class MemoryManager

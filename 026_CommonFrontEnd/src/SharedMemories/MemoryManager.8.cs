@@ -7,27 +7,16 @@ using System.Windows;
 using C = CommonFrontEnd.Common;
 using Institution = CommonFrontEnd.Model.Institution;
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Common.Enumerations;
+using static CommonFrontEnd.Common.Enumerations;
 using CommonFrontEnd.Model.Institution;
 using CommonFrontEnd.Model.ETIMessageStructure;
 using System.Windows.Controls.Primitives;
-using CommonFrontEnd.Model.ReportExportCommonMethods;
 using CommonFrontEnd.Model;
-using CommonFrontEnd.Model.CircuitInformation;
 using CommonFrontEnd.View;
 using CommonFrontEnd.View.Institution;
 using CommonFrontEnd.ViewModel;
-using CommonFrontEnd.View.MarketWatch;
-using CommonFrontEnd.ViewModel.MarketWatch;
-using CommonFrontEnd.View.Member;
-using CommonFrontEnd.ViewModel.Member;
 using CommonFrontEnd.ViewModel.Institution;
-using CommonFrontEnd.ViewModel.Member.MemberProfile;
-using CommonFrontEnd.View.Member.MemberProfile;
-using CommonFrontEnd.Common.Message;
 using System.Windows.Threading;
-using CommonFrontEnd.View.Common.Account;
-using IndexReceiveDistributer;
 using System.Windows.Automation.Peers;
 
 namespace CommonFrontEnd.SharedMemories

@@ -1,27 +1,17 @@
 using CommonFrontEnd.Global;
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Common.Enumerations;
+using static CommonFrontEnd.Common.Enumerations;
 using CommonFrontEnd.Model;
 using CommonFrontEnd.Model.Auction;
-using CommonFrontEnd.Model.Broadcast;
 using CommonFrontEnd.Model.ETIMessageStructure;
-using CommonFrontEnd.Model.Instrument;
 using CommonFrontEnd.Model.Institution;
-using CommonFrontEnd.Model.MIS;
-using CommonFrontEnd.Model.Notices;
 using CommonFrontEnd.Model.Order;
 using CommonFrontEnd.Model.Trade;
-using CommonFrontEnd.Model.Trade.CUM;
 using CommonFrontEnd.Processor;
-using CommonFrontEnd.Processor.Admin;
 using CommonFrontEnd.Processor.Auction;
 using CommonFrontEnd.Processor.INST;
-using CommonFrontEnd.Processor.MIS;
 using CommonFrontEnd.View;
 using CommonFrontEnd.ViewModel;
-using Common.Global;
-using Common.Processor;
-using Common.ViewModel;
 using System;
 using System.Collections.Concurrent;
 using System.Collections.Generic;
@@ -31,13 +21,11 @@ using System.Windows;
 using CommonFrontEnd.ViewModel.Auction;
 using CommonFrontEnd.Model.Admin;
 using CommonFrontEnd.ViewModel.DigitalClock;
-using CommonFrontEnd.Model.Admin.MIS;
 using System.Windows.Controls;
 using CommonFrontEnd.View.Auction;
 using System.IO.Compression;
 using CommonFrontEnd.ViewModel.Admin;
 using CommonFrontEnd.ViewModel.Trade;
-using CommonFrontEnd.Model.Upload;
 
 namespace CommonFrontEnd.SharedMemories
 {

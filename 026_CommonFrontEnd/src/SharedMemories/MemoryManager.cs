@@ -16,7 +16,6 @@ using CommonFrontEnd.Model.OTP;
 using CommonFrontEnd.Common;
 using CommonFrontEnd.Processor.Order;
 using CommonFrontEnd.ViewModel;
-using CryptoMessage;
 using System.Windows;
 using CommonFrontEnd.Model.Institution;
 using CommonFrontEnd.Model.Order;

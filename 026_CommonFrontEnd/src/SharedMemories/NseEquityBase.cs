@@ -1,4 +1,3 @@
-using CommonFrontEnd.b;
 
 namespace CommonFrontEnd.SharedMemories
 {

@@ -2,8 +2,6 @@ using CommonFrontEnd.Common;
 using System;
 using System.IO;
 using System.Xml;
-using static CommonFrontEnd.Logger;
-using static CommonFrontEnd.Global.MemoryManager;
 
 namespace CommonFrontEnd.SharedMemories
 {

@@ -11,7 +11,6 @@ using System.Xml.Linq;
 using System.Xml.Serialization;
 using CommonFrontEnd.Model;
 
-using Touchline.ScripInfo;
 
 using CommonFrontEnd.Common;
 using CommonFrontEnd.ViewModel;

@@ -1,5 +1,4 @@
 using System;
-using CommonFrontEnd.b;
 
 namespace CommonFrontEnd.SharedMemories
 {

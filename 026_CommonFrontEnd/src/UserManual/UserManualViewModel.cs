@@ -1,7 +1,5 @@
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Models;
 using CommonFrontEnd.ViewModel;
-using CryptoMessage;
 using System;
 using System.Linq;
 using System.Windows;

@@ -2,8 +2,6 @@ namespace CommonFrontEnd.Utility {
     using System;
     using System.Collections;
     using System.Collections.Generic;
-    using CommonFrontEnd.Utility.Interfaces_Abstract;
-    using CommonFrontEnd.Utility.Security;
     using System.Timers;
     using Utilities;
 

@@ -8,7 +8,6 @@ using System.Windows.Media.Imaging;
 using System.Windows.Navigation;
 using CommonFrontEnd.ViewModel;
 using System.IO;
-using CommonFrontEnd.BusinessLayer;
 using CommonFrontEnd.Common;
 using static CommonFrontEnd.ViewModel.MainWindowVM;
 

@@ -1,7 +1,6 @@
 using CommonFrontEnd.Common;
 using CommonFrontEnd.Model;
 using CommonFrontEnd.View.UserControls;
-using MarketWatch.Common;
 using RecordSplitter;
 using System;
 using System.Collections;

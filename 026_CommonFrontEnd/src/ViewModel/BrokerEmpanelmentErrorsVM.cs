@@ -2,7 +2,6 @@ using System;
 using System.Collections.ObjectModel;
 using System.Linq;
 using System.Windows;
-using CommonFrontEnd.CommonClass;
 using CommonFrontEnd.Common;
 using CommonFrontEnd.View.Institution;
 using CommonFrontEnd.ViewModel.Institution;

@@ -11,7 +11,6 @@ using System.Windows.Controls;
 using System.Windows.Controls.Primitives;
 using Microsoft.Win32;
 using RecordSplitter;
-using BowConstants = CommonFrontEnd.Common.BowConstants;
 using System.IO;
 using CommonFrontEnd.Model;
 

@@ -4,7 +4,7 @@ using System.Globalization;
 using System.Linq;
 using CommonFrontEnd.Common;
 using CommonFrontEnd.Global;
-using CommonFrontEnd.Common.Enumerations;
+using static CommonFrontEnd.Common.Enumerations;
 using CommonFrontEnd.Model;
 using CommonFrontEnd.Model.Trade;
 using CommonFrontEnd.Model.Profiling;

@@ -25,7 +25,6 @@ using Process = System.Diagnostics.Process;
 using CommonFrontEnd.Model.BOWMessageStructure;
 using System.Text.RegularExpressions;
 using CommonFrontEnd.Model.ETIMessageStructure;
-using StartAll;
 
 namespace CommonFrontEnd.ViewModel
 {

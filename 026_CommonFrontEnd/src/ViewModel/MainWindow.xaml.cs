@@ -1,13 +1,7 @@
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Common.Session;
-using CommonFrontEnd.Common.UserRole;
-using CommonFrontEnd.My_Code.Common_Class;
-using CommonFrontEnd.Service_References;
 using CommonFrontEnd.SharedMemories;
 using CommonFrontEnd.View;
 using CommonFrontEnd.ViewModel;
-using NotificationCenter;
-using PCOW_ALL_NSE_MW;
 using System;
 using System.ComponentModel;
 using System.Linq;

@@ -8,9 +8,6 @@ using System.Runtime.InteropServices;
 using CommonFrontEnd.Common;
 using System.Windows.Controls;
 using static CommonFrontEnd.Common.Enumerations;
-using CommonFrontEnd.Common.Extensions;
-using AppCore;
-using static AppCore.SessionDetails;
 
 namespace CommonFrontEnd.ViewModel
 {

@@ -1,6 +1,4 @@
-using CommonFrontEnd.CommonCryptography;
 using CommonFrontEnd.Common;
-using CommonFrontEnd.ControllerModel;
 using CommonFrontEnd.SharedMemories;
 using System;
 using System.Collections.Generic;
@@ -10,7 +8,6 @@ using System.Windows.Threading;
 using System.Windows;
 using CommonFrontEnd.Controller;
 using System.IO;
-using CommonFrontEnd.UserModel;
 using System.Reflection;
 using System.Runtime.InteropServices;
 

@@ -10,7 +10,6 @@ using CommonFrontEnd.Model;
 using CommonFrontEnd.Model.Order;
 using CommonFrontEnd.Model.Trade;
 using CommonFrontEnd.SharedMemories;
-using CommonFrontEnd.ViewModel.Common;
 
 namespace CommonFrontEnd.ViewModel
 {

@@ -1,4 +1,3 @@
-using CommonFrontEnd.HelperClass;
 using CommonFrontEnd.Common;
 using CommonFrontEnd.SharedMemories;
 using CommonFrontEnd.View;
@@ -9,12 +8,8 @@ using System.Windows;
 using System.Windows.Controls;
 using System.Windows.Forms;
 using System.Security;
-using CommonFrontEnd.Common.NetworkHelpers.HTTP;
-using CommonFrontEnd.Common.ClientServer;
-using CommonFrontEnd.Common.Deciphering;
-using CommonFrontEnd.Common.Enumerations;
+using static CommonFrontEnd.Common.Enumerations;
 using System.Windows.Input;
-using CommonFrontEnd.BowFiles;
 using System.ComponentModel;
 using Application = System.Windows.Application;
 using MessageBox = System.Windows.Forms.MessageBox;

@@ -1,5 +1,4 @@
 using BroadcastHelper;
-using SQLite;
 using CommonFrontEnd.Common;
 using CommonFrontEnd.Global;
 using CommonFrontEnd.Model;
@@ -8,7 +7,6 @@ using CommonFrontEnd.View;
 using CommonFrontEnd.View.Alerts;
 using CommonFrontEnd.View.Auction;
 using CommonFrontEnd.View.Trade;
-using CommonFrontEnd.View.Touchline;
 using CommonFrontEnd.ViewModel.Touchline;
 using BroadcastMaster;
 using CommonFrontEnd.SharedMemories;
@@ -32,22 +30,17 @@ using SocketConnection;
 using System.Threading;
 using KeyMaps.BlockData;
 using KeyMaps;
-using CommonFrontEnd.View.TickersWindow;
-using CommonFrontEnd.ViewModel.TickersWindow;
 using System.Collections.ObjectModel;
 using System.ComponentModel;
 using BroadcastHelper.Manager;
 using System.Windows.Controls;
 using System.Windows.Input;
-using CommonFrontEnd.BPF.Handlers;
 using MultiLegMW.View.OpeningMarketWatch;
 using MultiLegMW.Handlers.OpeningMarketWatch;
 using System.Windows.Threading;
 using Utilities;
-using CommonFrontEnd.Socket;
 
 using CommonFrontEnd.Model.Trade;
-using CommonFrontEnd.Common.ClientWrappers;
 
 namespace CommonFrontEnd.ViewModel
 {

@@ -1,29 +1,12 @@
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Common.Events;
-using CommonFrontEnd.Common.Helper;
-using CommonFrontEnd.CommunicationLayer;
-using CommonFrontEnd.DAO;
-using CommonFrontEnd.GlobalRules;
 using CommonFrontEnd.Global;
 using CommonFrontEnd.Model;
 using CommonFrontEnd.Model.Order;
 using CommonFrontEnd.Model.Trade;
-using CommonFrontEnd.PubSubHubandSpoke;
 using CommonFrontEnd.SharedMemories;
 using CommonFrontEnd.View;
-using CommonFrontEnd.View.Alert;
 using CommonFrontEnd.View.Auction;
-using CommonFrontEnd.View.BlockOrder;
-using CommonFrontEnd.View.Graph;
 using CommonFrontEnd.View.Login;
-using CommonFrontEnd.View.NetPosition;
-using CommonFrontEnd.View.OrderBook;
-using CommonFrontEnd.View.OrderEntry;
-using CommonFrontEnd.View.Performance;
-using CommonFrontEnd.View.PriceDifferences;
-using CommonFrontEnd.View.PublicDisclosure;
-using CommonFrontEnd.View.ReportManager;
-using CommonFrontEnd.View.Stop;
 using CommonFrontEnd.View.Trade;
 using CommonFrontEnd.View.TradeTicker;
 using Microsoft.Win32;
@@ -45,8 +28,6 @@ using System.Timers;
 using System.Windows;
 using System.Windows.Markup;
 using System.Windows.Threading;
-using ExceptionUtility = CommonFrontEnd.Common.ExceptionUtility;
-using Graph = CommonFrontEnd.Common.Graph;
 using Window = System.Windows.Window;
 
 namespace CommonFrontEnd.ViewModel

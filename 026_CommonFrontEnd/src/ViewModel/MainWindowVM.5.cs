@@ -1,6 +1,5 @@
 using System.Windows;
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Session;
 
 namespace CommonFrontEnd.ViewModel
 {

@@ -5,7 +5,6 @@ using CommonFrontEnd.Model.Order;
 using CommonFrontEnd.Model.Trade;
 using CommonFrontEnd.Processor.Auction;
 using CommonFrontEnd.Processor.INST;
-using CommonFrontEnd.Processor.Login;
 using CommonFrontEnd.Processor.Order;
 using CommonFrontEnd.Processor.Trade;
 using CommonFrontEnd.SharedMemories;

@@ -1,5 +1,5 @@
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Common.Enumerations;
+using static CommonFrontEnd.Common.Enumerations;
 using CommonFrontEnd.Global;
 using CommonFrontEnd.Model.Profiling;
 using CommonFrontEnd.SharedMemories;
@@ -9,7 +9,6 @@ using CommonFrontEnd.View.Login;
 using CommonFrontEnd.View.Order;
 using CommonFrontEnd.View.Session;
 using CommonFrontEnd.View.Settings;
-using CommonFrontEnd.View.Touchline;
 using CommonFrontEnd.ViewModel.Institution;
 using CommonFrontEnd.ViewModel.Order;
 using CommonFrontEnd.ViewModel.Profiling;

@@ -1,7 +1,6 @@
 #region NameSpaces
 
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Interface;
 using CommonFrontEnd.Model;
 using CommonFrontEnd.View;
 using Microsoft.Win32;

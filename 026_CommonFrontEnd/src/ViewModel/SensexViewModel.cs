@@ -1,5 +1,4 @@
 using CommonFrontEnd.Common;
-using Enums;
 using Utilities.UtilitiesHelper;
 
 namespace CommonFrontEnd.ViewModel

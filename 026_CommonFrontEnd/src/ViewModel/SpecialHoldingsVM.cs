@@ -5,17 +5,14 @@ using System.Collections;
 using System.ComponentModel;
 using System.Data;
 using System.Linq;
-using CommonFrontEnd.Common.BowConstants;
 using CommonFrontEnd.Common;
 using System.Windows;
 
-using CommonFrontEnd.Properties;
 using System.Windows.Media;
 using System.Windows.Controls;
 using System.Windows.Controls.Primitives;
 using RecordSplitter;
 using CommonFrontEnd.ViewModel.UserControlVM;
-using CommonFrontEnd.View.Popups.IPOPopups;
 using Utilities;
 
 namespace CommonFrontEnd.ViewModel

@@ -1,5 +1,4 @@
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Common.Interface;
 using CommonFrontEnd.Model.Institution;
 using CommonFrontEnd.View.Institution;
 using CommonFrontEnd.ViewModel.Institution;

@@ -2,7 +2,6 @@ using System;
 using CommonFrontEnd.Common;
 using System.Linq;
 using System.Windows.Controls;
-using CommonFrontEnd.BusinessLogicLayer;
 using CommonFrontEnd.Infrastructure;
 namespace CommonFrontEnd.ViewModel
 {

@@ -4,7 +4,6 @@ using System.Linq;
 using System.Timers;
 using System.Windows;
 using System.Windows.Input;
-using 싱 = CommonFrontEnd.Global.SecureUserInput;
 
 namespace 슥
 {

@@ -2,7 +2,6 @@ namespace 슥
 {
     using b;
     using CommonFrontEnd.Common;
-    using CommonFrontEnd.DataModel;
     using CommonFrontEnd.View.Settings;
     using System;
     using System.Linq;

@@ -12,7 +12,6 @@ using CommonFrontEnd.View.Order;
 using CommonFrontEnd.View;
 using CommonFrontEnd.Global;
 using Common = CommonFrontEnd.Common;
-using ScripDetails = CommonFrontEnd.Model.ScripDetails;
 
 namespace 슥
 {

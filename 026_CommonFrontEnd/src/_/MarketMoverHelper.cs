@@ -1,4 +1,3 @@
-using Packets;
 using System.Collections.Concurrent;
 
 namespace 슥

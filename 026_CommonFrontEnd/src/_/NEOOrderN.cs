@@ -1,19 +1,13 @@
 using System;
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Common.Enumerations.Order;
+using static CommonFrontEnd.Common.Enumerations.Order;
 using CommonFrontEnd.Global;
 using CommonFrontEnd.Model.Order;
 using CommonFrontEnd.Processor.Order;
-using CommonFrontEnd.Service;
 using CommonFrontEnd.ViewModel;
 using CommonFrontEnd.ViewModel.Order;
-using CommonFrontEnd.ViewModel.Quotes;
-using MarketWatch.Common.Enumerations;
 using System.Windows;
-using CommonFrontEnd.Externals;
 using CommonFrontEnd.SharedMemories;
-using CommonFrontEnd.Common.Constants;
-using CommonFrontEnd.Model.OtherApplications;
 using Common = CommonFrontEnd.Common;
 using Validations = CommonFrontEnd.Common.Validations;
 

@@ -1,11 +1,10 @@
 namespace 슥
 {
     using CommonFrontEnd.Common;
-    using CommonFrontEnd.Common.Enumerations;
-    using CommonFrontEnd.Common.Enumerations.Order;
+    using static CommonFrontEnd.Common.Enumerations;
+    using static CommonFrontEnd.Common.Enumerations.Order;
     using CommonFrontEnd.Global;
     using CommonFrontEnd.Model.Order;
-    using CommonFrontEnd.RecordHandler.RequestHandler;
     using CommonFrontEnd.SharedMemories;
     using CommonFrontEnd.ViewModel;
     using System;

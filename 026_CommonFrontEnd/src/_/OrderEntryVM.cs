@@ -6,7 +6,7 @@ namespace 슥
     using System.Linq;
     using System.Runtime.CompilerServices;
     using CommonFrontEnd.Common;
-    using CommonFrontEnd.Common.Enumerations;
+    using static CommonFrontEnd.Common.Enumerations;
     using CommonFrontEnd.Model.Profiling;
     using CommonFrontEnd.SharedMemories;
     using CommonFrontEnd.ViewModel;

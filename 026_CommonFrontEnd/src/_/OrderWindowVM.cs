@@ -1,6 +1,6 @@
 using CommonDialog;
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Common.Enumerations.Order;
+using static CommonFrontEnd.Common.Enumerations.Order;
 using CommonFrontEnd.Model;
 using CommonFrontEnd.SharedMemories;
 using CommonFrontEnd.ViewModel;

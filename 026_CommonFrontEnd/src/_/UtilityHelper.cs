@@ -2,7 +2,6 @@ using CommonFrontEnd.Common;
 using CommonFrontEnd.Global;
 using CommonFrontEnd.ViewModel;
 using CommonFrontEnd.ViewModel.Order;
-using CommonFrontEnd.ViewModel.Order.BlockDeal;
 using System.Linq;
 using System.Windows;
 using static CommonFrontEnd.Common.Enumerations.Order;

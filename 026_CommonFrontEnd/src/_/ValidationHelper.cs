@@ -1,4 +1,3 @@
-using Packets;
 
 namespace 슥
 {

@@ -9,11 +9,8 @@ using System.Windows;
 using System.Windows.Controls;
 using System.Windows.Input;
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Common.Enumerations.Order;
-using CommonFrontEnd.Controllers;
+using static CommonFrontEnd.Common.Enumerations.Order;
 using CommonFrontEnd.Model;
-using CommonFrontEnd.NetworkCommunication.Global;
-using CommonFrontEnd.ScripInformation.Global;
 using CommonFrontEnd.View.Order;
 
 namespace 슥

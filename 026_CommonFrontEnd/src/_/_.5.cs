@@ -1,7 +1,5 @@
 using CommonFrontEnd.Common;
 using CommonFrontEnd.SharedMemories;
-using CommonFrontEnd.Utilities.Constant;
-using CommonFrontEnd.Utilities.DataModel;
 using System;
 using System.Collections.ObjectModel;
 using System.Globalization;

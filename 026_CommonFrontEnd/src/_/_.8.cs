@@ -8,16 +8,11 @@ using System.Windows.Forms.Integration;
 using BroadcastReceiver;
 using CommonDialog;
 using CommonFrontEnd.Common;
-using CommonFrontEnd.View.Common;
-using CommonFrontEnd.Common.Utility;
 using CommonFrontEnd.SharedMemories;
 using CommonFrontEnd.Model.Profiling;
 using Utilities;
-using CommonFrontEnd.ViewModel.Common;
 using CommonFrontEnd.View.Order;
-using DataFeedModule;
 using System.Speech.Synthesis;
-using CommonFrontEnd.View.SnapQuote;
 using System.Data;
 
 namespace 슥

@@ -4,10 +4,6 @@ using CommonFrontEnd.SharedMemories;
 using CommonFrontEnd.View.Order;
 using CommonFrontEnd.ViewModel;
 using CommonFrontEnd.ViewModel.Profiling;
-using CommonFrontEnd.ViewModel.Reports;
-using NetworkManager;
-using OrderHandler;
-using RequestProcessor;
 using System;
 using System.Collections.Concurrent;
 using System.Collections.Generic;
@@ -16,7 +12,6 @@ using System.Runtime.CompilerServices;
 using System.Threading;
 using System.Windows;
 using System.Windows.Threading;
-using Unity;
 
 namespace 슥
 {

@@ -4,7 +4,6 @@ using CommonFrontEnd.Global;
 using CommonFrontEnd.SharedMemories;
 using CommonFrontEnd.View;
 using CommonFrontEnd.ViewModel;
-using CommonMessage;
 using System;
 using System.Collections.Generic;
 using System.ComponentModel;

@@ -11,18 +11,11 @@ using CommonFrontEnd.Model;
 using CommonFrontEnd.Global;
 using CommonFrontEnd.Common;
 using CommonFrontEnd.View;
-using CommonFrontEnd.View.Label;
 using System.Windows.Controls.Primitives;
 using Utilities;
 using CommonFrontEnd.SharedMemories;
-using CommonFrontEnd.View.IOCOrder;
 using CommonFrontEnd.View.Order;
-using CommonFrontEnd.View.SpreadSheet;
 using BroadcastHelper;
-using CommonFrontEnd.Processor.Message;
-using SQLite.NET;
-using CommonFrontEnd.View.OptionChain;
-using ApiHeaderStruct;
 namespace 슥
 {
     internal partial class 쌊 : CommonFrontEnd.ViewModel.BaseViewModel

@@ -1,11 +1,7 @@
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Common.Enumerations;
-using CommonFrontEnd.Controller.Broadcast;
-using CommonFrontEnd.PolledData;
+using static CommonFrontEnd.Common.Enumerations;
 using CommonFrontEnd.SharedMemories;
 using CommonFrontEnd.Utility;
-using CommonFrontEnd.View.ViewModel;
-using MarketWatch.Views;
 using System;
 using System.Collections.ObjectModel;
 using System.Linq;

@@ -3,7 +3,6 @@ using System.Linq;
 using System.Windows;
 using System.Windows.Controls;
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Common.Messages;
 using CommonFrontEnd.Model.Order;
 using CommonFrontEnd.Processor.Order;
 using CommonFrontEnd.SharedMemories;

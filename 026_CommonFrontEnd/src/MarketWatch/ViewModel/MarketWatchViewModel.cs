@@ -3,7 +3,6 @@ using System.Windows;
 using System.Windows.Input;
 using CommonFrontEnd.Model.Profiling;
 using CommonFrontEnd.SharedMemories;
-using CommonFrontEnd.SharedMemories.MasterSharedMemory;
 
 namespace MarketWatch.ViewModel
 {

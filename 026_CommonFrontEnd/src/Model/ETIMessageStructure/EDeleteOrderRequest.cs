@@ -1,5 +1,3 @@
-using CommonFrontEnd.ExceptionHandling;
-using CommonFrontEnd.Market;
 
 namespace CommonFrontEnd.Model.ETIMessageStructure
 {

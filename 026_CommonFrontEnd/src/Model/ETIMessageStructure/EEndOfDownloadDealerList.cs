@@ -1,4 +1,3 @@
-using CommonFrontEnd.Library;
 
 namespace CommonFrontEnd.Model.ETIMessageStructure
 {

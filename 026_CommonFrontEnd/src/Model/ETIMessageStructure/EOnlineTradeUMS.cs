@@ -1,6 +1,4 @@
 using System.Collections.Generic;
-using CommonFrontEnd.ExceptionHandling;
-using CommonFrontEnd.Market;
 
 namespace CommonFrontEnd.Model.ETIMessageStructure
 {

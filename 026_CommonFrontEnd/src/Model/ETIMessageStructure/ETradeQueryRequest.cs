@@ -1,4 +1,3 @@
-using CommonFrontEnd.ExceptionHandling;
 
 namespace CommonFrontEnd.Model.ETIMessageStructure
 {

@@ -1,4 +1,4 @@
-using CommonFrontEnd.Common.Enumerations.Order;
+using static CommonFrontEnd.Common.Enumerations.Order;
 using CommonFrontEnd.ViewModel;
 using System;
 

@@ -1,6 +1,5 @@
 using System;
 using System.Linq;
-using MlkCallback;
 using CommonFrontEnd.ViewModel;
 using System.Diagnostics;
 

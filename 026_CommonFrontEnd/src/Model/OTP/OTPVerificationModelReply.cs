@@ -1,4 +1,3 @@
-using CommonFrontEnd.Model.MarketWatch;
 
 namespace CommonFrontEnd.Model.OTP
 {

@@ -1,6 +1,5 @@
 #region using directives
 
-using CommonFrontEnd.CommonFO.Class;
 using CommonFrontEnd.ViewModel;
 using Utilities;
 

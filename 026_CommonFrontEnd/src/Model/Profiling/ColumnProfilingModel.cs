@@ -4,7 +4,7 @@ namespace CommonFrontEnd.Model.Profiling
     /// One saved grid column setting for a member, trader and screen, bound to the column profiling
     /// views.
     /// </summary>
-    public class ColumnProfilingModel : System.ComponentModel.INotifyPropertyChanged
+    public class ColumnProfilingModel : global::System.ComponentModel.INotifyPropertyChanged
     {
 
         /// <summary>
@@ -185,17 +185,17 @@ namespace CommonFrontEnd.Model.Profiling
 
 
 
-        public event System.ComponentModel.PropertyChangedEventHandler PropertyChanged;
+        public event global::System.ComponentModel.PropertyChangedEventHandler PropertyChanged;
         /// <summary>
         /// Public so callers can raise a refresh for any property name, including an empty one
         /// meaning all properties.
         /// </summary>
         public void NotifyPropertyChanged(string propertyName = "")
         {
-            System.ComponentModel.PropertyChangedEventHandler PropertyChangedEvent = PropertyChanged;
+            global::System.ComponentModel.PropertyChangedEventHandler PropertyChangedEvent = PropertyChanged;
             if (PropertyChangedEvent != null)
             {
-                System.ComponentModel.PropertyChangedEventArgs e = new System.ComponentModel.PropertyChangedEventArgs(propertyName);
+                global::System.ComponentModel.PropertyChangedEventArgs e = new global::System.ComponentModel.PropertyChangedEventArgs(propertyName);
                 PropertyChanged(this, e);
             }
         }

@@ -1,6 +1,4 @@
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Model.TradingLimit;
-using CommonFrontEnd.View.ScripSnapView;
 
 namespace CommonFrontEnd.Model.Trade
 {

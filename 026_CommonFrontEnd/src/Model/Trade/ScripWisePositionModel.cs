@@ -2,7 +2,7 @@ using System;
 using System.Linq;
 using System.ComponentModel;
 using System.Collections.Generic;
-using CommonFrontEnd.Common.Enumerations;
+using static CommonFrontEnd.Common.Enumerations;
 using CommonFrontEnd.SharedMemories;
 
 namespace CommonFrontEnd.Model.Trade

@@ -5,7 +5,7 @@ using CommonFrontEnd.ViewModel;
 using System.Windows;
 using CommonFrontEnd.Global;
 using CommonFrontEnd.Model.Auction;
-using CommonFrontEnd.Common.Enumerations;
+using static CommonFrontEnd.Common.Enumerations;
 using System.Linq;
 using CommonFrontEnd.ViewModel.Auction;
 using CommonFrontEnd.SharedMemories;

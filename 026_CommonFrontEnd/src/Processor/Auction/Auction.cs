@@ -5,8 +5,7 @@ using CommonFrontEnd.ViewModel;
 using System.Windows;
 using CommonFrontEnd.Global;
 using CommonFrontEnd.Model.Auction;
-using CommonFrontEnd.Common.Enumerations;
-using static CommonFrontEnd.Common.ETIServerConnector;
+using static CommonFrontEnd.Common.Enumerations;
 using CommonFrontEnd.SharedMemories;
 using CommonFrontEnd.ViewModel.Auction;
 

@@ -1,4 +1,4 @@
-using CommonFrontEnd.Common.Enumerations;
+using static CommonFrontEnd.Common.Enumerations;
 using CommonFrontEnd.Controller;
 using CommonFrontEnd.Global;
 using CommonFrontEnd.Model.ETIMessageStructure;
@@ -7,7 +7,6 @@ using CommonFrontEnd.ViewModel;
 using CommonFrontEnd.ViewModel.Trade;
 using System.Linq;
 using System.Windows;
-using static CommonFrontEnd.Global.Constants;
 
 namespace CommonFrontEnd.Processor.Auction
 {

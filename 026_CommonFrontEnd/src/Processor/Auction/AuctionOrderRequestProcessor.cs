@@ -7,7 +7,6 @@ using CommonFrontEnd.ViewModel.Trade;
 using System.Collections.Concurrent;
 
 using Utilities;
-using static CommonFrontEnd.Global.Socketconnection;
 
 namespace CommonFrontEnd.Processor.Auction
 {

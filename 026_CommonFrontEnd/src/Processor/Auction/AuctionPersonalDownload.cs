@@ -1,5 +1,5 @@
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Common.Enumerations;
+using static CommonFrontEnd.Common.Enumerations;
 using CommonFrontEnd.Controller;
 using CommonFrontEnd.Global;
 using CommonFrontEnd.Model.Auction;
@@ -13,7 +13,6 @@ using SubscribeList;
 using System;
 using System.Collections.Generic;
 using System.Windows;
-using static CommonFrontEnd.Global.GlobalDbFeeder;
 
 namespace CommonFrontEnd.Processor.Auction
 {

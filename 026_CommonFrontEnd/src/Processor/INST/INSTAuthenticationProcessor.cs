@@ -10,7 +10,6 @@ using System.Text;
 using System.Threading;
 using System.Windows;
 using CommonFrontEnd.Processor.BOW;
-using Models.Constants;
 using CommonFrontEnd.Model.ETIMessageStructure;
 using CommonFrontEnd.Model.Institution;
 using CommonFrontEnd.SharedMemories;
@@ -20,12 +19,10 @@ using CommonFrontEnd.View.Login;
 using CommonFrontEnd.View.PersonalDownload;
 using CommonFrontEnd.ViewModel.DigitalClock;
 using CommonFrontEnd.ViewModel.Login;
-using CommonFrontEnd.ViewModel.OtherTerminal;
 using CommonFrontEnd.Model.Order;
 using System.Diagnostics;
 using CommonFrontEnd.ViewModel;
 using CommonFrontEnd.View.OtherTerminal;
-using Models.Models.Login;
 
 namespace CommonFrontEnd.Processor.INST
 {

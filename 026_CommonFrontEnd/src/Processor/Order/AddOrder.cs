@@ -4,13 +4,12 @@ namespace CommonFrontEnd.Processor.Order
     using System.Linq;
     using System.Windows;
     using CommonFrontEnd.Common;
-    using CommonFrontEnd.Common.Enumerations;
-    using CommonFrontEnd.Common.Enumerations.Order;
+    using static CommonFrontEnd.Common.Enumerations;
+    using static CommonFrontEnd.Common.Enumerations.Order;
     using CommonFrontEnd.Global;
     using CommonFrontEnd.Model;
     using CommonFrontEnd.Model.BOWMessageStructure;
     using CommonFrontEnd.Model.ETIMessageStructure;
-    using CommonFrontEnd.Model.Histogram;
     using CommonFrontEnd.Model.Order;
     using CommonFrontEnd.Model.Profiling;
     using CommonFrontEnd.Processor.BOW;

@@ -7,7 +7,6 @@ using CommonFrontEnd.ViewModel;
 using CommonFrontEnd.ViewModel.Auction;
 using CommonFrontEnd.ViewModel.Institution;
 using CommonFrontEnd.ViewModel.Order;
-using FrontEndHelpers;
 using System;
 using System.Collections.Generic;
 using System.Linq;

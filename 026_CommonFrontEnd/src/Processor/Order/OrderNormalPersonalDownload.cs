@@ -1,6 +1,6 @@
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Common.Enumerations;
-using CommonFrontEnd.Common.Enumerations.Order;
+using static CommonFrontEnd.Common.Enumerations;
+using static CommonFrontEnd.Common.Enumerations.Order;
 using CommonFrontEnd.Model.ETIMessageStructure;
 using CommonFrontEnd.Model.Order;
 using CommonFrontEnd.View.Order;
@@ -13,15 +13,11 @@ using System.Linq;
 using System.Windows;
 using System.Reflection;
 using BroadcastMaster;
-using OMS.BaseArchitecture;
-using CommonFrontEnd.Model.Enums;
 using CommonFrontEnd.SharedMemories;
-using OMS.BOW;
 using System.Net.NetworkInformation;
 using System.Windows.Threading;
 using System.Windows.Input;
 using CommonDialog.ViewModel;
-using CommonFrontEnd.SPANMargin.Entities.Margins;
 
 namespace CommonFrontEnd.Processor.Order
 {

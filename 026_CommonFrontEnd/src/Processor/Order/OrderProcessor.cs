@@ -1,6 +1,6 @@
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Common.Enumerations;
-using CommonFrontEnd.Common.Enumerations.Order;
+using static CommonFrontEnd.Common.Enumerations;
+using static CommonFrontEnd.Common.Enumerations.Order;
 using CommonFrontEnd.Controller.Order;
 using CommonFrontEnd.Global;
 using CommonFrontEnd.Infrastructure;

@@ -5,18 +5,14 @@ using CommonFrontEnd.Model.BOWMessageStructure;
 using CommonFrontEnd.Model.ETIMessageStructure;
 using CommonFrontEnd.Model.Order;
 using CommonFrontEnd.Processor.BOW;
-using CommonFrontEnd.Processor.ExchangeRequest;
 using CommonFrontEnd.SharedMemories;
 using CommonFrontEnd.ViewModel;
 using CommonFrontEnd.ViewModel.Order;
-using Converters;
 using System;
 using System.Collections.Concurrent;
 using System.Linq;
 using System.Text;
 using system = System.Windows;
-using CommonFrontEnd.Definitions;
-using CommonFrontEnd.DataModel.Cash;
 
 namespace CommonFrontEnd.Processor.Order
 {

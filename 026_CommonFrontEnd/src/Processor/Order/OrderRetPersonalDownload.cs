@@ -6,7 +6,7 @@ using System.Windows;
 using System.Reflection;
 using CommonFrontEnd.Common;
 using CommonFrontEnd.SharedMemories;
-using CommonFrontEnd.Common.Enumerations;
+using static CommonFrontEnd.Common.Enumerations;
 
 namespace CommonFrontEnd.Processor.Order
 {

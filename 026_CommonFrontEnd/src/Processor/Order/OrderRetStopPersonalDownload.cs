@@ -1,6 +1,6 @@
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Common.Enumerations;
-using CommonFrontEnd.Common.Enumerations.Order;
+using static CommonFrontEnd.Common.Enumerations;
+using static CommonFrontEnd.Common.Enumerations.Order;
 using CommonFrontEnd.Model.ETIMessageStructure;
 using CommonFrontEnd.Model.Order;
 using CommonFrontEnd.View.Order;
@@ -9,13 +9,10 @@ using System.Collections.Generic;
 using System.Linq;
 using System.Linq.Expressions;
 using System.Windows.Controls;
-using OMS.BaseArchitecture;
-using OMS.BOW;
 using System.Reflection;
 using CommonFrontEnd.SharedMemories;
 using System.Windows;
 using CommonFrontEnd.ViewModel;
-using CommonFrontEnd.Model.Enums;
 using System.Net.NetworkInformation;
 using BroadcastMaster;
 

@@ -2,19 +2,15 @@ using System;
 using CommonFrontEnd.Model.ETIMessageStructure;
 using CommonFrontEnd.Model.Order;
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Common.Enumerations;
+using static CommonFrontEnd.Common.Enumerations;
 using System.Windows;
-using ComManager;
 using CommonFrontEnd.SharedMemories;
 using System.Windows.Controls;
 using CommonFrontEnd.ViewModel;
 using System.Reflection;
 using BroadcastMaster;
-using OMS.BaseArchitecture;
 using System.Windows.Threading;
-using CommonFrontEnd.Model.Enums;
 using CommonFrontEnd.View.Order;
-using OMS.BOW;
 using System.Net.NetworkInformation;
 
 namespace CommonFrontEnd.Processor.Order

@@ -1,7 +1,6 @@
 using CommonFrontEnd.Common;
 using CommonFrontEnd.Model.ETIMessageStructure;
 using CommonFrontEnd.SharedMemories;
-using CommonFrontEnd.Static;
 using CommonFrontEnd.ViewModel;
 using System;
 using System.Linq;

@@ -1,13 +1,12 @@
 using System;
 using System.Windows;
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Common.Enumerations;
+using static CommonFrontEnd.Common.Enumerations;
 using CommonFrontEnd.Model;
 using CommonFrontEnd.Model.ETIMessageStructure;
 using CommonFrontEnd.Model.Order;
 using CommonFrontEnd.SharedMemories;
 using CommonFrontEnd.View;
-using CommonFrontEnd.View.MarketWatch;
 using CommonFrontEnd.ViewModel;
 namespace CommonFrontEnd.Processor.Order
 {

@@ -1,9 +1,6 @@
-using BOW.Model;
-using BOW.ViewModel;
 using CommonFrontEnd.Common;
 using CommonFrontEnd.Controller;
 using CommonFrontEnd.Model;
-using CommonFrontEnd.Model.ETIMessageStructure.BOWMessageStructure;
 using CommonFrontEnd.SharedMemories;
 using CommonFrontEnd.Utility;
 

@@ -4,9 +4,6 @@ namespace CommonFrontEnd.Utility.Factory
     using System.Collections.Generic;
     using System.Reflection;
     using System.Windows;
-    using Interfaces_Abstract;
-    using Message;
-    using Message.Servlets;
     using Utility;
     using Utility.DBProvider;
 
@@ -88,8 +85,6 @@ namespace CommonFrontEnd.Utility.Factory
     using System.Collections;
 
     using CommonFrontEnd.Utility;
-    using Interfaces_Abstract;
-    using CommonFrontEnd.Utility.Security;
     using System.Reflection;
     using System.Collections.Generic;
     using System.Linq;

@@ -1,16 +1,12 @@
 using CommonFrontEnd.Common;
-using CommonFrontEnd.View.Trading;
 using CommonFrontEnd.ViewModel;
 using CommonFrontEnd.ViewModel.Admin;
-using Models.Admin;
 using System;
 using System.ComponentModel;
 using System.Windows;
 using System.Windows.Input;
 using System.Windows.Threading;
-using static MarketWatchM.UDPModels;
 using System.Text.RegularExpressions;
-using CommonFrontEnd.Common.UserControls;
 
 namespace CommonFrontEnd.View.Admin
 {

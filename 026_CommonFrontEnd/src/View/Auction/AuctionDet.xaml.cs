@@ -5,8 +5,6 @@ using System.Windows;
 using System.Windows.Controls;
 using System.Windows.Input;
 using static CommonFrontEnd.Common.CommonFunctions;
-using static CommonFrontEnd.Common.ModuleFrontRenewalFunctions;
-using static CommonFrontEnd.Common.WindowExtensions;
 using static CommonFrontEnd.ViewModel.MainWindowVM;
 
 namespace CommonFrontEnd.View.Auction

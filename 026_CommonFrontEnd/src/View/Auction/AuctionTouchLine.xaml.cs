@@ -10,8 +10,6 @@ using System.Windows.Input;
 using System.Windows.Media;
 using System.Windows.Threading;
 using static CommonFrontEnd.Common.CommonFunctions;
-using static CommonFrontEnd.Common.ModuleFrontRenewalFunctions;
-using static CommonFrontEnd.Common.WindowExtensions;
 using static CommonFrontEnd.ViewModel.MainWindowVM;
 
 namespace CommonFrontEnd.View.Auction

@@ -1,6 +1,5 @@
 using CommonFrontEnd.Common;
 using CommonFrontEnd.ViewModel;
-using CommonFrontEnd.ViewModel.CorporateAction;
 using System;
 using System.ComponentModel;
 using System.Windows;

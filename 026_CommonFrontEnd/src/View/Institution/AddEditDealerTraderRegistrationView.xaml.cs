@@ -3,8 +3,6 @@ using System.Linq;
 using System.Windows;
 using System.Windows.Interop;
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Controls;
-using CommonFrontEnd.Msgcode;
 using CommonFrontEnd.ViewModel;
 using CommonFrontEnd.ViewModel.Institution;
 

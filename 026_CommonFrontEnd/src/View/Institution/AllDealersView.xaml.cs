@@ -2,7 +2,6 @@ using System.Windows;
 using System.Windows.Controls;
 using System.Windows.Interop;
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Msgcode;
 using CommonFrontEnd.ViewModel;
 using CommonFrontEnd.ViewModel.Institution;
 

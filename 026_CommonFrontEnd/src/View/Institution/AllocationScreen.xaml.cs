@@ -3,7 +3,6 @@ using System.Windows;
 using System.Windows.Input;
 using CommonFrontEnd.Common;
 using CommonFrontEnd.ViewModel;
-using CommonFrontEnd.ViewModel.ClientUpload;
 
 namespace CommonFrontEnd.View.Institution
 {

@@ -3,7 +3,6 @@ using System.Windows;
 using CommonFrontEnd.Common;
 using System.ComponentModel;
 using System.Windows.Input;
-using CommonFrontEnd.Controls;
 using CommonFrontEnd.ViewModel;
 
 namespace CommonFrontEnd.View.Institution

@@ -1,5 +1,4 @@
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Controls;
 using CommonFrontEnd.ViewModel;
 using System;
 using System.ComponentModel;

@@ -4,7 +4,6 @@ using CommonFrontEnd.Processor.INST;
 using CommonFrontEnd.ViewModel;
 using System.Windows;
 using System.Windows.Input;
-using mW;
 
 namespace CommonFrontEnd.View.Login
 {

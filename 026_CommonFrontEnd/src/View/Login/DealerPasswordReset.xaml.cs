@@ -4,33 +4,18 @@ namespace CommonFrontEnd.View.Login
 {
     using System.Windows.Controls;
     using System.Windows.Input;
-    using System.Windows.Interactivity;
     using GongSolutions.Wpf.DragDrop;
     using GongSolutions.Wpf.DragDrop.Utilities;
-    using UnityControl.View;
-    using UnityControl.Common;
-    using UnityControl.ViewModels;
-    using FilterCreator;
     using BroadcastHelper;
-    using CommonFrontEnd.Processor.GRACE;
     using KeyMaps.WPF.Common.Actions;
     using KeyMaps.WPF.Common.Keyboard;
-    using CommonFrontEnd.AdminRequestResponse;
     using CommonFrontEnd.Processor;
-    using CommonFrontEnd.Processor.MARSAT;
-    using CommonFrontEnd.AdminRequestResponse.GRACE;
     using CommonFrontEnd.Processor.INST;
-    using CommonFrontEnd.Processor.ICE;
-    using CommonFrontEnd.Processor.Caden;
-    using CommonFrontEnd.View.Layouts;
     using Utilities;
     using CommonFrontEnd.Common;
     using System.Windows.Media.Animation;
-    using CommonFrontEnd.Processor.CLCM;
-    using CommonFrontEnd.Processor.FIX;
     using Renci.SshNet;
     using Renci.SshNet.Common;
-    using MdmAdapter.Common;
     using Utilities.UtilityService;
 
     /// <summary>

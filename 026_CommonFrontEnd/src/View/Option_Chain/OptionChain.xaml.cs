@@ -4,7 +4,6 @@ using System.Windows.Controls;
 using System.Windows.Controls.Primitives;
 using System.ComponentModel;
 using System.Windows.Media;
-using CommonFrontEnd.ViewModel.OptionChainWindow;
 using System.IO;
 using MultiLegMW;
 using CommonFrontEnd.Model.OptionChainWindow;

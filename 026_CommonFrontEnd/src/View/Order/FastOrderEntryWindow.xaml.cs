@@ -1,7 +1,5 @@
 using System;
 using System.Windows;
-using MarketWatch.Utillity.VisualKrypton.KeyMaps;
-using MarketWatch.Communication.Response;
 using System.Windows.Input;
 using System.ComponentModel;
 using System.Windows.Controls;

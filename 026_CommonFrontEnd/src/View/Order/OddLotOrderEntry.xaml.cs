@@ -5,7 +5,6 @@ using System.ComponentModel;
 
 using CommonFrontEnd.Common;
 using CommonFrontEnd.ViewModel;
-using CommonFrontEnd.FE.View.Order;
 
 namespace CommonFrontEnd.View.Order
 {

@@ -1,6 +1,5 @@
 using CommonFrontEnd.Common;
 using CommonFrontEnd.ViewModel.Order;
-using LZ4Sharp;
 using System.ComponentModel;
 using System.Threading;
 using System.Windows;

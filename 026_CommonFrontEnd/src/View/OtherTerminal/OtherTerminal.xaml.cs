@@ -5,7 +5,6 @@ using System;
 using System.Windows;
 using System.Windows.Controls;
 using System.ComponentModel;
-using CommonFrontEnd.ViewModel.OtherTerminal;
 
 namespace CommonFrontEnd.View.OtherTerminal
 {

@@ -1,6 +1,5 @@
 using CommonFrontEnd.Common;
 using CommonFrontEnd.ViewModel;
-using CommonFrontEnd.ViewModel.OtherTerminal;
 using System;
 using System.ComponentModel;
 using System.Windows;

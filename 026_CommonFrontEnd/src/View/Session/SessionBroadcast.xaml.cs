@@ -1,5 +1,4 @@
 using CommonFrontEnd.Common;
-using CommonFrontEnd.ViewModel.Session;
 using System;
 using System.Windows;
 using System.ComponentModel;

@@ -1,5 +1,3 @@
-using CommonFrontEnd.Properties;
-using CommonFrontEnd.View.Terminal.Masters;
 using CommonFrontEnd.ViewModel;
 using CommonFrontEnd.ViewModel.Trade;
 using System.Windows;

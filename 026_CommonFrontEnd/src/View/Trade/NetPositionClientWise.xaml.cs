@@ -1,5 +1,4 @@
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Properties;
 using CommonFrontEnd.ViewModel;
 using CommonFrontEnd.ViewModel.Trade;
 using System;

@@ -5,7 +5,6 @@ namespace CommonFrontEnd.View.Trade
     using System.Windows;
     using System.Windows.Input;
     using CommonFrontEnd.Common;
-    using CommonFrontEnd.Publisher;
     using CommonFrontEnd.ViewModel;
     using CommonFrontEnd.ViewModel.Trade;
     using Utilities.Logger;

@@ -6,7 +6,6 @@ namespace CommonFrontEnd.View.Trade
     using System.Windows.Controls;
     using System.Windows.Input;
     using CommonFrontEnd.Common;
-    using CommonFrontEnd.Publisher;
     using CommonFrontEnd.ViewModel;
     using CommonFrontEnd.ViewModel.Trade;
     using CommonFrontEnd.ViewModel.TradeTicker;

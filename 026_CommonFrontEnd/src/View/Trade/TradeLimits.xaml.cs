@@ -2,7 +2,6 @@ using System.ComponentModel;
 using System.Windows;
 using System.Windows.Input;
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Publisher;
 using CommonFrontEnd.ViewModel;
 using CommonFrontEnd.ViewModel.Trade;
 

@@ -1,4 +1,3 @@
-using CommonFrontEnd.ViewModel.ZALVITROBulletins;
 using System;
 using System.Windows;
 using System.Windows.Input;

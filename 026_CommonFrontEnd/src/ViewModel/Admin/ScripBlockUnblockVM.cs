@@ -1,5 +1,4 @@
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Helper;
 using CommonFrontEnd.Model.Admin;
 using CommonFrontEnd.Model.Trade;
 using CommonFrontEnd.SharedMemories;

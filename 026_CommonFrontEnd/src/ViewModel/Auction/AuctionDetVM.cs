@@ -1,13 +1,9 @@
-using Broadcast.HelperFunctions;
 using CommonFrontEnd.Common;
 using CommonFrontEnd.Global;
 using CommonFrontEnd.Model.Auction;
 using CommonFrontEnd.Model.Order;
-using CommonFrontEnd.Processor.Common;
 using CommonFrontEnd.Processor.Order;
 using CommonFrontEnd.View.Auction;
-using NSE.RecordLayerFormats.Auction;
-using RefLibForCS;
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
@@ -17,7 +13,6 @@ using System.Windows;
 using System.Windows.Controls;
 using System.Windows.Input;
 using static BroadcastMaster;
-using static CommonFrontEnd.ViewModel.Auction.MainWindowVM;
 namespace CommonFrontEnd.ViewModel.Auction
 {
     public class AuctionDetVM : BaseViewModel

@@ -1,6 +1,4 @@
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Common.Security;
-using CommonFrontEnd.Local_Database;
 
 using CommonFrontEnd.Model.Auction;
 using CommonFrontEnd.Processor.Auction;

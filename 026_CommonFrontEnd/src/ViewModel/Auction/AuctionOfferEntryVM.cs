@@ -13,16 +13,13 @@ using CommonFrontEnd.ViewModel.Profiling;
 using CommonFrontEnd.SharedMemories;
 using CommonFrontEnd.Model;
 using CommonFrontEnd.Model.Auction;
-using CommonFrontEnd.Models.Objects;
 using CommonFrontEnd.Processor;
 using CommonFrontEnd.Processor.Auction;
 using BroadcastReceiver;
 using BroadcastMaster;
-using CommonFrontEnd.Model.SubscribeList;
 using SubscribeList;
 using CommonFrontEnd.View;
 using CommonFrontEnd.View.Auction;
-using CommonFrontEnd.Json_Objects;
 using MessageBox = System.Windows.MessageBox;
 
 namespace CommonFrontEnd.ViewModel.Auction

@@ -18,7 +18,6 @@ using System.Linq;
 using System.Windows;
 using System.Windows.Controls;
 using System.Windows.Data;
-using LS = CommonFrontEnd.Resource.LanguageConverter;
 
 namespace CommonFrontEnd.ViewModel.Auction
 {

@@ -5,7 +5,6 @@ namespace CommonFrontEnd.ViewModel.ConsolidatedMBP
     using CommonDialog;
     using CommonFrontEnd.Common;
     using CommonFrontEnd.Infrastructure;
-    using CommonFrontEnd.Interface;
     using CommonFrontEnd.Model.ConsolidatedMBP;
     using CommonFrontEnd.View.ConsolidatedMBP;
     using CommonFrontEnd.View.UserControls;

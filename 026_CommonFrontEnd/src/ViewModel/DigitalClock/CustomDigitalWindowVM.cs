@@ -5,7 +5,6 @@ using System.Timers;
 using System.Windows;
 using System.Windows.Threading;
 using CommonFrontEnd.Common;
-using CommonFrontEnd.EntityClasses;
 using CommonFrontEnd.SharedMemories;
 using CommonFrontEnd.ViewModel.Institution;
 

@@ -1,24 +1,11 @@
 namespace CommonFrontEnd.ViewModel.Institution
 {
     using CommonFrontEnd.Common;
-    using CommonFrontEnd.Model.BEST;
-    using CommonFrontEnd.Model.DirectReg;
     using CommonFrontEnd.Model.ETIMessageStructure;
-    using CommonFrontEnd.Model.Exchange;
     using CommonFrontEnd.Model.Institution;
-    using CommonFrontEnd.Model.MarketWatch;
-    using CommonFrontEnd.Model.Processor;
-    using CommonFrontEnd.Model.RMMessageStructure;
-    using CommonFrontEnd.Model.XTSMessageModel.MarketData;
-    using CommonFrontEnd.Properties;
     using CommonFrontEnd.Processor.INST;
-    using CommonFrontEnd.Processor.MarketWatch;
-    using CommonFrontEnd.Processor.Models.Response;
     using CommonFrontEnd.SharedMemories;
     using CommonFrontEnd.View.Institution;
-    using CommonFrontEnd.ViewModel.LogFilesVM;
-    using CommonFrontEnd.ViewModel.MarketWatch;
-    using CommonFrontEnd.XTS;
     using System;
     using System.Collections.Concurrent;
     using System.Collections.Generic;

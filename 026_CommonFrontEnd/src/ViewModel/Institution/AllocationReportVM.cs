@@ -5,13 +5,11 @@ using System.IO;
 using System.Linq;
 using System.Text;
 using System.Windows;
-using System.Windows.Interactivity;
 using CommonFrontEnd.Common;
 using CommonFrontEnd.Global;
 using CommonFrontEnd.Model.Institution;
 using CommonFrontEnd.SharedMemories;
 using CommonFrontEnd.View.Institution;
-using static CommonFrontEnd.ViewModel.Institution.ParentInstructionVM;
 
 namespace CommonFrontEnd.ViewModel.Institution
 {

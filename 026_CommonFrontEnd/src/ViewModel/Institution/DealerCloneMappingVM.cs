@@ -12,7 +12,6 @@ using CommonFrontEnd.Model;
 using CommonFrontEnd.Model.ETIMessageStructure;
 using CommonFrontEnd.Model.Institution;
 using CommonFrontEnd.Processor.INST;
-using CommonFrontEnd.Properties;
 using CommonFrontEnd.SharedMemories;
 using CommonFrontEnd.View.Institution;
 

@@ -1,7 +1,6 @@
 using CommonFrontEnd.Common;
 using CommonFrontEnd.Model;
 using CommonFrontEnd.Model.ETIMessageStructure;
-using CommonFrontEnd.Model.Instructions;
 using CommonFrontEnd.Model.Institution;
 using CommonFrontEnd.Model.Order;
 using CommonFrontEnd.Model.Profiling;

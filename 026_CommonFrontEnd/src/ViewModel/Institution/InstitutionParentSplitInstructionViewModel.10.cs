@@ -12,15 +12,8 @@ using CommonFrontEnd.View.Institution;
 using iTextSharp.text;
 using iTextSharp.text.pdf;
 using static CommonFrontEnd.Common.Enumerations;
-using static CommonFrontEnd.Common.LogUtility;
 using static CommonFrontEnd.Model.Institution.ParentInstructionModel;
-using static CommonFrontEnd.Model.Institution.PregenDealerSettingsModel;
-using static CommonFrontEnd.ViewModel.Institution.EInstituteDetailsViewModel;
-using static CommonFrontEnd.ViewModel.Institution.InstitutionAllClientInstructionsViewModel;
-using static CommonFrontEnd.ViewModel.Institution.InstitutionInstructionEntryViewModel;
-using static CommonFrontEnd.ViewModel.Institution.InstitutionTWSViewModel;
 using static CommonFrontEnd.ViewModel.Profiling.FileNameVM;
-using static MultilegMW.ViewModel.CollumnLayoutVM;
 
 namespace CommonFrontEnd.ViewModel.Institution
 {

@@ -1,7 +1,6 @@
 namespace CommonFrontEnd.ViewModel.Institution
 {
 	using CommonFrontEnd.Common;
-	using CommonFrontEnd.Common.Logger;
 	using CommonFrontEnd.Model.Institution;
 	using CommonFrontEnd.Processor.INST;
 	using CommonFrontEnd.SharedMemories;
@@ -15,8 +14,6 @@ namespace CommonFrontEnd.ViewModel.Institution
 	using System.Text;
 	using System.Windows;
 
-	using static CommonFrontEnd.Common.MockConstantString;
-	using static CommonFrontEnd.Common.TWMSFunction;
 
 	public partial class InstitutionParentSplitInstructionViewModel : BaseViewModel
 	{

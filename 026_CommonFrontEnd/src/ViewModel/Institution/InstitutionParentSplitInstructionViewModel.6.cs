@@ -25,28 +25,18 @@ using CommonFrontEnd.Model;
 
 using CommonFrontEnd.Model.Institution;
 
-using CommonFrontEnd.Model.Interactivity;
 
 using CommonFrontEnd.View.Institution;
 
-using CommonFrontEnd.View.MarketMode;
 
-using CommonFrontEnd.ViewModel.GreekCalculator;
 
-using CommonFrontEnd.ViewModel.MarketMode;
 
-using CommonFrontEnd.ViewModel.OtherTerminal;
-using CommonFrontEnd.DTO;
-using CommonFrontEnd.PreLogin;
 
 using CommonFrontEnd.Common;
 
-using neo.FrontEnd.Helper;
 
 using CommonFrontEnd.SharedMemories;
 
-using Mi.Common;
-using Mi.Common.Enum;
 
 namespace CommonFrontEnd.ViewModel.Institution
 {

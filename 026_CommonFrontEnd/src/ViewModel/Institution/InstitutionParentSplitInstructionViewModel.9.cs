@@ -9,7 +9,6 @@ using System.Windows;
 
 #region MarketWatch NameSpace
 using CommonFrontEnd.Common;
-using CommonFrontEnd.PelneVoApiCommon;
 using CommonFrontEnd.Model.Institution;
 #endregion
 #endregion

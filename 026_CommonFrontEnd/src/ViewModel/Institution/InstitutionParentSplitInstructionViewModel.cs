@@ -8,7 +8,6 @@ using CommonFrontEnd.SharedMemories;
 using CommonFrontEnd.View;
 using CommonFrontEnd.View.Institution;
 using CommonFrontEnd.ViewModel.DigitalClock;
-using CommonFrontEnd.ViewModel.INST;
 using CommonFrontEnd.ViewModel.Order;
 using CommonFrontEnd.ViewModel.Profiling;
 using iTextSharp.text;

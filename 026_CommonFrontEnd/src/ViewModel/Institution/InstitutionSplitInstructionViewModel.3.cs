@@ -1,7 +1,6 @@
 using CommonFrontEnd.Common;
 using CommonFrontEnd.Model.Institution;
 using CommonFrontEnd.SharedMemories;
-using CommonFrontEnd.SubscribeUnsubscribe;
 using CommonFrontEnd.View;
 using CommonFrontEnd.View.Institution;
 using CommonFrontEnd.ViewModel.DigitalClock;

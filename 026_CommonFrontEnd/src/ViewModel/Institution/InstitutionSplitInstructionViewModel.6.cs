@@ -4,7 +4,6 @@ using System;
 using CommonFrontEnd.SharedMemories;
 using System.Linq;
 using System.Windows;
-using static CommonFrontEnd.Common.LoginDetails;
 
 namespace CommonFrontEnd.ViewModel.Institution
 {

@@ -4,7 +4,6 @@ using System.Linq;
 using System.Windows;
 using CommonFrontEnd.Model.Institution;
 using CommonFrontEnd.Common;
-using ScoreboardProject;
 using CommonFrontEnd.Processor.INST;
 using CommonFrontEnd.View.Institution;
 using MarketWatch;

@@ -5,7 +5,6 @@ using System.Linq;
 using System.Windows;
 
 using CommonFrontEnd.Model.Institution;
-using CommonFrontEnd.Model.Setup;
 using CommonFrontEnd.Common;
 using System.Windows.Controls;
 using CommonFrontEnd.Model.ETIMessageStructure;
@@ -14,21 +13,10 @@ using BroadcastHelper;
 using MarketWatch;
 using HTTPRequestHelper;
 using CommonFrontEnd.Model;
-using CommonFrontEnd.Model.DisclosedQuantity;
 using CommonFrontEnd.SharedMemories;
-using CommonFrontEnd.ViewModel.DisclosedQuantity;
-using CommonFrontEnd.Model.MiddleOfficeSellSide;
 using CommonFrontEnd.View.Order;
 
-using CommonFrontEnd.Model.AlertsModel;
-using CommonFrontEnd.Model.ConfigModelOnline;
-using CommonFrontEnd.Model.Agency;
-using NSE.Online.Request.Institution;
-using NSE.Online.Response.Institution;
 using CommonFrontEnd.View.Institution;
-using NSE.Online.Request.Agency;
-using NSE.Online.Response.Agency;
-using MiddleOfficeClass = CommonFrontEnd.ViewModel.MiddleOfficeSellSide.MiddleOfficeSellSideViewModel;
 
 #endregion Using Directives
 

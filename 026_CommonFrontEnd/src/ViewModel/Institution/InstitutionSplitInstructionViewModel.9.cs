@@ -3,8 +3,8 @@ using System.Collections.Generic;
 using System.Linq;
 using System.Windows;
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Common.Enumerations;
-using CommonFrontEnd.Common.Enumerations.Order;
+using static CommonFrontEnd.Common.Enumerations;
+using static CommonFrontEnd.Common.Enumerations.Order;
 using CommonFrontEnd.SharedMemories;
 using CommonFrontEnd.Model;
 using System.Windows.Input;
@@ -13,8 +13,6 @@ using CommonFrontEnd.View.Institution;
 using System.Windows.Threading;
 using CommonFrontEnd.View;
 using System.Windows.Controls;
-using CommonFrontEnd.ViewModel.Home;
-using CommonFrontEnd.MainWindowViewModel;
 using System.Text.RegularExpressions;
 
 namespace CommonFrontEnd.ViewModel.Institution

@@ -1,13 +1,12 @@
 using BroadcastReceiver;
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Common.Enumerations;
-using CommonFrontEnd.Common.Enumerations.Order;
+using static CommonFrontEnd.Common.Enumerations;
+using static CommonFrontEnd.Common.Enumerations.Order;
 using CommonFrontEnd.Model;
 using CommonFrontEnd.Model.Institution;
 using CommonFrontEnd.Processor.INST;
 using CommonFrontEnd.SharedMemories;
 using CommonFrontEnd.View.Institution;
-using CommonFrontEnd.ViewModel.GPP;
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;

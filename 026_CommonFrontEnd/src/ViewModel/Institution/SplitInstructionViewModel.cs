@@ -4,19 +4,14 @@ using System;
 using System.Linq;
 using System.Windows;
 using CommonFrontEnd.View.Institution;
-using CommonFrontEnd.Common.Enumerations;
-using CommonFrontEnd.Common.Enumerations.Order;
+using static CommonFrontEnd.Common.Enumerations;
+using static CommonFrontEnd.Common.Enumerations.Order;
 using CommonFrontEnd.Common.Enumerations.Upload;
 using CommonFrontEnd.Common.Enumerations.Distribute;
 using CommonFrontEnd.Controller;
-using CommonFrontEnd.Controller.Institution;
 using CommonFrontEnd.SharedMemories;
-using CommonFrontEnd.Common.Logging;
 using Utilities;
-using CommonFrontEnd.View.MarketWatch;
-using CommonFrontEnd.Controller.MarketWatch;
 using GongSolutions.Wpf.DragDrop;
-using System.Windows.Interactivity;
 namespace CommonFrontEnd.ViewModel.Institution
 {
     public partial class InstitutionSplitInstructionViewModel : BaseViewModel

@@ -9,7 +9,6 @@ using CommonFrontEnd.Model;
 using CommonFrontEnd.Model.OTP;
 using CommonFrontEnd.Processor;
 using MarketWatch.ViewModel.OTP;
-using static CommonFrontEnd.Common.MarketWatchIDs;
 using static CommonFrontEnd.Processor.OTPSend;
 
 

@@ -1,5 +1,4 @@
 using CommonFrontEnd.Common;
-using CommonFrontEnd.DBLogics.Order;
 using CommonFrontEnd.Model;
 using CommonFrontEnd.Model.Order;
 using CommonFrontEnd.SharedMemories;

@@ -24,9 +24,7 @@ namespace CommonFrontEnd.ViewModel.Order
     using CommonFrontEnd.View.Profiling;
     using CommonFrontEnd.View.Settings;
     using CommonFrontEnd.ViewModel.Profiling;
-    using GetDataInCSVFiles;
     using Microsoft.Win32;
-    using SocketInterface;
 
     /// <summary>
     /// Fully Executed Order View Model.

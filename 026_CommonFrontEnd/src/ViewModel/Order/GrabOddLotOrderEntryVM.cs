@@ -2,7 +2,6 @@ using CommonFrontEnd.Common;
 using CommonFrontEnd.Global;
 using CommonFrontEnd.Model.Order;
 using CommonFrontEnd.Processor.Order;
-using CommonFrontEnd.Queue.Order;
 using CommonFrontEnd.SharedMemories;
 using CommonFrontEnd.View;
 using CommonFrontEnd.View.Order;

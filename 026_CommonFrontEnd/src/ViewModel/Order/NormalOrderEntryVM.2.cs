@@ -1,12 +1,7 @@
 #region Using Directives
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Common.Enumerations.Order;
-using CommonFrontEnd.MVVM;
-using CommonFrontEnd.Order.NormalOrderView;
+using static CommonFrontEnd.Common.Enumerations.Order;
 using CommonFrontEnd.SharedMemories;
-using CommonFrontEnd.ViewModel.Order.SpreadOrder;
-using CommonNormalOrderEntry;
-using CommonUtils;
 using System;
 using System.Linq;
 using System.Linq.Expressions;

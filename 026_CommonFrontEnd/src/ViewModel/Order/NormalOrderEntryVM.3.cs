@@ -3,7 +3,6 @@ using CommonFrontEnd.Processor.Order;
 using CommonFrontEnd.Common;
 using CommonFrontEnd.SharedMemories;
 using CommonFrontEnd.Global;
-using CommonFrontEnd.Ref;
 using CommonFrontEnd.Model.Order;
 
 namespace CommonFrontEnd.ViewModel.Order

@@ -2,23 +2,13 @@ using System;
 using System.Linq;
 using System.Windows.Input;
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Common.Enumerations;
+using static CommonFrontEnd.Common.Enumerations;
 using System.Windows.Controls;
 using CommonFrontEnd.Global;
 using CommonFrontEnd.SharedMemories;
-using CommonFrontEnd.Common.Log;
-using CommonFrontEnd.Persistance;
 using System.Windows;
-using CommonFrontEnd.Common.Log.Models;
-using CommonFrontEnd.View._Order;
-using static CommonFrontEnd.Processor.SingleOrderRequestProcessor;
-using static CommonFrontEnd.Processor.SingleOrderRequestProcessor.ModifyOrder;
 using CommonFrontEnd.View.Order;
 using CommonFrontEnd.Processor.Order;
-using CommonFrontEnd.Models;
-using CommonFrontEnd.Common.Log.Handler;
-using CommonFrontEnd.Common.Report;
-using CommonFrontEnd.Common.PDFReport;
 
 namespace CommonFrontEnd.ViewModel.Order
 {

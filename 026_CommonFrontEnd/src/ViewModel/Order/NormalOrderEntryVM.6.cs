@@ -3,20 +3,14 @@
 using CommonFrontEnd.Common;
 using CommonFrontEnd.Common.Enumerations.Exchange;
 using CommonFrontEnd.Common.Enumerations.Login;
-using CommonFrontEnd.Common.Enumerations.Order;
+using static CommonFrontEnd.Common.Enumerations.Order;
 using CommonFrontEnd.Global;
-using CommonFrontEnd.Model.Broadcast;
-using CommonFrontEnd.Model.CustomDataGrid;
 using CommonFrontEnd.Model.Profiling;
 using CommonFrontEnd.SharedMemories;
 using CommonFrontEnd.View;
 using CommonFrontEnd.View.Order;
-using CommonFrontEnd.ViewModel.Broadcast;
-using CommonFrontEnd.ViewModel.Mapping;
 using System;
 using System.Linq;
-using CustomMatrixGrid.CoreEngine.ViewModel;
-using Parser = GenericUDPListner.BusinessLogic.QuickParser;
 using System.Runtime.CompilerServices;
 using System.Security.Permissions;
 

@@ -1,14 +1,13 @@
 using BroadcastMaster;
 using BroadcastReceiver;
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Common.Enumerations.Order;
+using static CommonFrontEnd.Common.Enumerations.Order;
 using CommonFrontEnd.Global;
 using CommonFrontEnd.Model;
 using CommonFrontEnd.Model.Order;
 using CommonFrontEnd.SharedMemories;
 using CommonFrontEnd.View;
 using CommonFrontEnd.View.Order;
-using ConfigReader;
 using System;
 using System.Collections.Generic;
 using System.Linq;
@@ -17,7 +16,7 @@ using System.Windows.Controls;
 using System.Windows.Input;
 using SubscribeList;
 using System.Threading;
-using CommonFrontEnd.Common.Enumerations;
+using static CommonFrontEnd.Common.Enumerations;
 
 namespace CommonFrontEnd.ViewModel.Order
 {

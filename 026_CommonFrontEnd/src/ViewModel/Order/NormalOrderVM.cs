@@ -1,14 +1,9 @@
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Common.Enumerations;
-using CommonFrontEnd.Interfaces;
-using CommonFrontEnd.Model.Contracts;
-using CommonFrontEnd.Model.Login;
+using static CommonFrontEnd.Common.Enumerations;
 using CommonFrontEnd.Model.Order;
 using CommonFrontEnd.Processor.Order;
 using CommonFrontEnd.SharedMemories;
-using CommonFrontEnd.ViewModel.Contracts;
 using CommonFrontEnd.ViewModel.Profiling;
-using CommonFrontEnd.ViewModelUtility;
 using System;
 using System.Data;
 using System.Linq;

@@ -7,7 +7,7 @@ namespace CommonFrontEnd.ViewModel.Order
     using System.Windows;
     using System.Windows.Controls;
     using CommonFrontEnd.Common;
-    using CommonFrontEnd.Common.Enumerations.Order;
+    using static CommonFrontEnd.Common.Enumerations.Order;
     using CommonFrontEnd.Global;
     using CommonFrontEnd.Model.Order;
     using CommonFrontEnd.Processor.Order;

@@ -4,8 +4,6 @@ using System.Collections.ObjectModel;
 using System.Linq;
 using System.Windows;
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Factory;
-using CommonFrontEnd.Interface;
 using CommonFrontEnd.Model.Institution;
 using CommonFrontEnd.Model.Order;
 using CommonFrontEnd.Processor.Order;

@@ -12,23 +12,17 @@ using System.Collections.Generic;
 using System.Windows.Controls.Primitives;
 using CommonFrontEnd.Common;
 using CommonFrontEnd.ViewModel.Profiling;
-using CommonFrontEnd.Common.Interface.Order;
 using CommonFrontEnd.SharedMemories;
 using System.Collections.ObjectModel;
-using CommonFrontEnd.Common.Enumerations;
+using static CommonFrontEnd.Common.Enumerations;
 using CommonFrontEnd.Model;
 using CommonFrontEnd.Model.Order;
-using CommonFrontEnd.Encryption;
 using CommonFrontEnd.Processor.Order;
-using CommonFrontEnd.ViewModel.Market;
 using CommonFrontEnd.Model.Profiling;
 using CommonFrontEnd.View.Profiling;
 using CommonFrontEnd.View.Settings;
 using System.Windows.Media;
 using System.Windows.Controls;
-using CommonFrontEnd.ViewModel.ButtonsAndTabs;
-using CommonFrontEnd.Common.OrderRequestHandler;
-using CommonFrontEnd.Processor.Profiling;
 
 
 namespace CommonFrontEnd.ViewModel.Order

@@ -9,7 +9,6 @@ using System.Linq;
 using System.Collections.ObjectModel;
 using System.Windows;
 using Enum = CommonFrontEnd.Common.Enumerations;
-using CommonFrontEnd.ViewModel.MarketWatchVM;
 
 namespace CommonFrontEnd.ViewModel.Profiling
 {

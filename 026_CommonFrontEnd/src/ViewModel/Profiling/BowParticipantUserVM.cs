@@ -4,8 +4,6 @@ using CommonFrontEnd.Model.Profiling;
 using CommonFrontEnd.SharedMemories;
 using CommonFrontEnd.View;
 using CommonFrontEnd.View.Profiling;
-using CommonFrontEnd.View.SpecializedView;
-using CommonFrontEnd.ViewModel.MarketWatchVM;
 using System;
 using System.Collections.ObjectModel;
 using System.Linq;

@@ -5,7 +5,6 @@ using CommonFrontEnd.Model;
 using System.Collections.ObjectModel;
 using CommonFrontEnd.Common;
 using CommonFrontEnd.View;
-using CommonFrontEnd.ViewModel.MarketWatchVM;
 using System.Windows;
 using CommonFrontEnd.View.Profiling;
 

@@ -1,6 +1,5 @@
 using System.Collections.ObjectModel;
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Service;
 using CommonFrontEnd.ViewModel.Admin;
 using CommonFrontEnd.View.Order;
 

@@ -1,14 +1,8 @@
 using BroadcastReceiver;
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Engine.WindowsMessageRelay;
 using CommonFrontEnd.Model;
-using CommonFrontEnd.Properties;
 using CommonFrontEnd.SharedMemories;
-using CommonFrontEnd.View.UserControl.Touchline;
-using CommonMethods;
-using EE;
 using GalaSoft.MvvmLight.CommandWpf;
-using P19;
 using System;
 using System.Collections.Concurrent;
 using System.Collections.Generic;

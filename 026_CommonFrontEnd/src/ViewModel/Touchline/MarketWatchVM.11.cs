@@ -1,19 +1,12 @@
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Common.Enumerations;
+using static CommonFrontEnd.Common.Enumerations;
 using CommonFrontEnd.Infrastructure;
 using CommonFrontEnd.Model;
-using CommonFrontEnd.Model.Record;
 using CommonFrontEnd.View.UserControls;
 using CommonFrontEnd.ViewModel;
-using CommonFrontEnd.ViewModel.MarketInfo;
 using CommonFrontEnd.ViewModel.Order;
-using DataClassLibrary.View;
-using DataFeedModule;
-using LZ4Sharp;
 using Microsoft.Win32;
-using MWModel;
 using SocketConnection;
-using SQLite;
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
@@ -32,18 +25,12 @@ using System.Windows.Data;
 using System.Windows.Documents;
 using System.Windows.Media;
 using System.Windows.Threading;
-using Util;
-using Terminal = CommonFrontEnd.ViewModel.Terminal;
-using Screen = CommonFrontEnd.View.Touchline.Screen;
 using Renci.SshNet;
 using GongSolutions.Wpf.DragDrop;
 using GongSolutions.Wpf.DragDrop.Utilities;
-using System.Windows.Interactivity;
-using CommonFrontEnd.View.Touchline;
 using CommonFrontEnd.View.Order;
 using RecordSplitter;
 using CommonFrontEnd.ViewModel.Touchline;
-using CommonFrontEnd.View.TouchLine;
 namespace CommonFrontEnd.ViewModel.Touchline
 {
     public partial class MarketWatchVM : INotifyPropertyChanged

@@ -1,9 +1,5 @@
-using Business;
 using CommonFrontEnd.Common;
 using CommonFrontEnd.Model;
-using CommonFrontEnd.Models;
-using CommonFrontEnd.Models.DatabaseModels;
-using CommonFrontEnd.Services;
 using CommonFrontEnd.SharedMemories;
 using GongSolutions.Wpf.DragDrop;
 using System;

@@ -2,17 +2,13 @@
 using BroadcastHelper;
 using BroadcastMaster;
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Common.CommonControls.ViewModel;
-using CommonFrontEnd.Enums;
 using CommonFrontEnd.Global;
 using CommonFrontEnd.Infrastructure;
 using CommonFrontEnd.Model;
 using CommonFrontEnd.Model.Profiling;
 using CommonFrontEnd.SharedMemories;
-using CommonFrontEnd.View.MainWindowView;
 using CommonFrontEnd.View.Order;
 using CommonFrontEnd.View.Settings;
-using CommonFrontEnd.View.Touchline;
 using CommonFrontEnd.ViewModel.Order;
 using CommonFrontEnd.ViewModel.Profiling;
 using CommonFrontEnd.ViewModel.Settings;
@@ -31,10 +27,8 @@ using System.Windows.Controls;
 using System.Windows.Controls.Primitives;
 using System.Windows.Input;
 using System.Windows.Interop;
-using UserAction;
 using Utilities;
 using static CommonFrontEnd.SharedMemories.MasterSharedMemory;
-using static CommonFrontEnd.SharedMemories.SubscribeScripMemory;
 using Timer = System.Timers.Timer;
 
 #endregion

@@ -1,6 +1,5 @@
 using BroadcastMaster;
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Controller.BroadcastManager;
 using CommonFrontEnd.Model;
 using CommonFrontEnd.Processor.BOW;
 using CommonFrontEnd.SharedMemories;

@@ -11,24 +11,14 @@ using System.Threading;
 using System.Windows;
 using System.Windows.Threading;
 using CommonFrontEnd.ViewModel.Order;
-using CommonFrontEnd.Enumerations;
 using CommonFrontEnd.Global;
-using CommonFrontEnd.Model.Touchline;
 using CommonFrontEnd.Processor.BOW;
-using CommonFrontEnd.BaseClasses;
 using System.Linq;
 using RecordSplitter;
-using CommonFrontEnd.DBConnection;
 using System.Reflection;
 using SubscribeList;
 using BroadcastHelper;
-using CommonFrontEnd.Interface.BreezeMate;
-using CommonFrontEnd.MarketMover;
-using CommonFrontEnd.View.Touchline;
-using CommonFrontEnd.Processor.TWSWatchProc;
-using CommonFrontEnd.Common.Extension;
 using System.Windows.Controls;
-using CommonFrontEnd.View.Touchline.ChildWindow;
 using CommonFrontEnd.Constants;
 
 namespace CommonFrontEnd.ViewModel.Touchline

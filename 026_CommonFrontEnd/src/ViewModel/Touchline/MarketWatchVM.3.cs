@@ -1,14 +1,12 @@
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Common.Enumerations;
+using static CommonFrontEnd.Common.Enumerations;
 using CommonFrontEnd.Global;
 using CommonFrontEnd.Model;
 using CommonFrontEnd.Model.Profiling;
 using CommonFrontEnd.SharedMemories;
 using CommonFrontEnd.View.Profiling;
 using CommonFrontEnd.View.Settings;
-using CommonFrontEnd.View.WatchLists.MWScripList;
 using CommonFrontEnd.ViewModel.Profiling;
-using CommonFrontEnd.Windows;
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;

@@ -1,17 +1,12 @@
-using CommonFrontEnd.CommunicationClasses;
 using CommonFrontEnd.Constants;
-using CommonFrontEnd.DataFetch;
-using CommonFrontEnd.DataParser.Velvivia;
 using CommonFrontEnd.Infrastructure;
 using CommonFrontEnd.Model;
-using CommonFrontEnd.View.Touchline;
 using KeyMaps;
 using SocketConnection;
 using System;
 using System.ComponentModel;
 using System.Windows;
 using System.Windows.Controls;
-using System.Windows.Interactivity;
 using Utilities;
 using Models = CommonFrontEnd.Model;
 using MultiLegMW;
@@ -19,7 +14,6 @@ using BroadcastHelper;
 using BroadcastHelper.Enums;
 using BroadcastHelper.TouchlineMessages;
 using static MultiLegMW.Expr;
-using MeaningMapping;
 using System.Windows.Threading;
 using Image = System.Windows.Controls.Image;
 

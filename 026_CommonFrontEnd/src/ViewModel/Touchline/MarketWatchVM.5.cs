@@ -1,8 +1,6 @@
 using System;
 using System.Windows;
 using System.ComponentModel;
-using CommonFrontEnd.BroadcastObj;
-using CommonFrontEnd.SocketOperations;
 using CommonFrontEnd.Infrastructure;
 namespace CommonFrontEnd.ViewModel.Touchline
 {

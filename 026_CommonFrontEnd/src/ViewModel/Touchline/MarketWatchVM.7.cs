@@ -5,24 +5,14 @@ using System.ComponentModel;
 using System.Globalization;
 using System.Windows;
 using System.Windows.Controls;
-using System.Windows.Interactivity;
-using CommonFrontEnd.Model.Touchline;
 using System.Linq;
 using System.Windows.Threading;
-using CommonFrontEnd.Common.Enumerations;
-using CommonFrontEnd.ViewModel.Menu;
+using static CommonFrontEnd.Common.Enumerations;
 using CommonFrontEnd.Common;
 using CommonFrontEnd.Model;
 using CommonFrontEnd.Infrastructure;
-using CommonFrontEnd.View.Touchline;
-using CommonFrontEnd.ViewModel.ScripPage;
-using MCAOrderResponse;
 using CommonFrontEnd.SharedMemories;
-using CommonFrontEnd.Utilities;
 using System.Xml.Serialization;
-using CommonFrontEnd.Socket;
-using CommonFrontEnd.Broadcast;
-using CommonFrontEnd.Broadcast.MultiLeg;
 using CommonFrontEnd.Model.Order;
 
 namespace CommonFrontEnd.ViewModel.Touchline

@@ -1,20 +1,12 @@
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Contracts.Implementation;
-using CommonFrontEnd.Contracts.Interface;
-using CommonFrontEnd.Enum;
-using CommonFrontEnd.Helper.Touchline;
 using CommonFrontEnd.Infrastructure;
 using CommonFrontEnd.Model;
-using CommonFrontEnd.Service;
-using CommonFrontEnd.Service.Touchline;
 using CommonFrontEnd.SharedMemories;
-using CommonFrontEnd.View.Touchline;
 using System;
 using System.Collections.Generic;
 using System.ComponentModel;
 using System.Reflection;
 using System.Windows;
-using TwoWayCommunication;
 
 namespace CommonFrontEnd.ViewModel.Touchline
 {

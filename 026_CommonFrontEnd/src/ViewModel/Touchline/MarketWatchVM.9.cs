@@ -3,8 +3,6 @@ using CommonFrontEnd.Global;
 using CommonFrontEnd.Model;
 using CommonFrontEnd.SharedMemories;
 using CommonFrontEnd.View.UserControls;
-using CommonFrontEnd.ViewModel.Profile;
-using Common_Component.ThreadManager;
 using Microsoft.Win32;
 using MultiLegMW;
 using System;

@@ -9,7 +9,7 @@ using System.Runtime.CompilerServices;
 using System.Windows;
 
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Common.Enumerations;
+using static CommonFrontEnd.Common.Enumerations;
 using CommonFrontEnd.Global;
 using CommonFrontEnd.Model;
 using CommonFrontEnd.SharedMemories;
@@ -20,8 +20,6 @@ using MultiLegMW;
 
 using Utilities.UtilitiesHelper;
 
-using static CommonFrontEnd.Common.FilePaths;
-using static CommonFrontEnd.Common.UtilityFunctions;
 
 namespace CommonFrontEnd.ViewModel.Touchline
 {

@@ -1,5 +1,4 @@
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Properties;
 using System.Windows;
 namespace CommonFrontEnd.ViewModel.TradeTicker
 {

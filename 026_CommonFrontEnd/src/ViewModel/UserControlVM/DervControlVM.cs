@@ -1,5 +1,3 @@
-using BoundCEModel;
-using BoundCEModel.InfoPortalTableAdapters;
 using System;
 using System.ComponentModel;
 using System.Data;
@@ -7,7 +5,6 @@ using System.Linq;
 using System.Windows;
 using Utilities;
 using Utilities.UserTradeSettingsBO;
-using static BoundCEModel.Enumerators;
 using static Utilities.UtilitiesHelper;
 
 namespace CommonFrontEnd.ViewModel.UserControlVM

@@ -4,21 +4,14 @@ using System.Windows;
 using System.Windows.Input;
 using CommonFrontEnd;
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Common.Enumerations.Order;
+using static CommonFrontEnd.Common.Enumerations.Order;
 using CommonFrontEnd.Global;
-using CommonFrontEnd.Messaging.Outgoing;
 using CommonFrontEnd.Model;
-using CommonFrontEnd.Model.Limit;
 using CommonFrontEnd.Model.Order;
 using CommonFrontEnd.Model.Profiling;
-using CommonFrontEnd.Model.Scripdetails;
-using CommonFrontEnd.Model.Scriptinfo;
-using CommonFrontEnd.Model.Template;
 using CommonFrontEnd.SharedMemories;
 using CommonFrontEnd.View.Alerts;
 using CommonFrontEnd.ViewModel;
-using CommonFrontEnd.ViewModel.Global;
-using OrderSliceValidation = CommonFrontEnd.Common.OrderSliceValidation;
 
 namespace MarketWatch.Orders.ViewModel
 {

@@ -3,7 +3,6 @@ using System.Linq;
 using System.Windows;
 using CommonFrontEnd.Common;
 using CommonFrontEnd.View.Mobile;
-using static CommonFrontEnd.Common.MarketWatchIDs;
 using CommonFrontEnd.ViewModel;
 using CommonFrontEnd.Model.OTP;
 using CommonFrontEnd.Processor;

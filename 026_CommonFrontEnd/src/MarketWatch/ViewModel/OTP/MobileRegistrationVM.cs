@@ -7,7 +7,6 @@ using CommonFrontEnd.Model;
 using CommonFrontEnd.Processor;
 using CommonFrontEnd.View.Mobile;
 using CommonFrontEnd.ViewModel;
-using static CommonFrontEnd.Common.MarketWatchIDs;
 
 namespace MarketWatch.ViewModel.OTP
 {

@@ -7,7 +7,7 @@ using CommonFrontEnd.SharedMemories;
 using System.Windows;
 using CommonFrontEnd.ViewModel;
 using static CommonFrontEnd.Common.CommonFunctions;
-using CommonFrontEnd.Common.Enumerations;
+using static CommonFrontEnd.Common.Enumerations;
 using static CommonFrontEnd.Common.Validations;
 using CommonFrontEnd.Global;
 using ScripSegment = CommonFrontEnd.Common.Enumerations.Order.ScripSegment;

@@ -3,6 +3,7 @@ using System.Windows;
 using System.Windows.Input;
 using CommonFrontEnd.Model.Profiling;
 using CommonFrontEnd.SharedMemories;
+using static CommonFrontEnd.SharedMemories.MasterSharedMemory;
 
 namespace MarketWatch.ViewModel
 {

@@ -1,0 +1,6 @@
+namespace CommonFrontEnd.Global
+{
+    public class UserDetails
+    {
+    }
+}

@@ -1,0 +1,6 @@
+namespace CommonFrontEnd.SharedMemories
+{
+    public class PartitionInfo
+    {
+    }
+}

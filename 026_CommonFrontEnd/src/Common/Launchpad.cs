@@ -5,7 +5,7 @@ using System.Reflection;
 using System.Windows;
 using System.Windows.Forms;
 using System.Windows.Input;
-using CommonFrontEnd.Infrastructure;
+using Infrastructure;
 using CommonFrontEnd.Model.OptionChainWindow;
 using CommonFrontEnd.View.ConsolidatedMBP;
 using CommonFrontEnd.View.Option_Chain;

@@ -1,7 +1,7 @@
 using System;
 using System.Windows.Controls;
 using Utilities;
-using CommonFrontEnd.Infrastructure;
+using Infrastructure;
 using System.Windows;
 
 namespace CommonFrontEnd.Common

@@ -12,7 +12,7 @@ namespace CommonFrontEnd.Common
    /// MessageCategory set on a failed rule. The institution variants may instead show a Yes/No box
    /// and return the user's answer.
    /// </summary>
-   public abstract class Validations
+   public abstract partial class Validations
     {
         #region Public Variables
 
@@ -20,18 +20,15 @@ namespace CommonFrontEnd.Common
         /// Exclusive upper bound for quantities, read with &gt;=. At 0, every positive quantity
         /// fails the limit check until a caller assigns it.
         /// </summary>
-        public static int MAXQTYLIMIT = 0;
         /// <summary>
         /// Bound for the scaled rate, not the typed rate. With precision 2 and a limit of 100000,
         /// the highest accepted plain price is 1000.00.
         /// </summary>
-        public static int MAXRATELIMIT = 0;
         /// <summary>
         /// Set only by ValidateInstitutionPrice. It is true when the user answered No to the
         /// circuit-band prompt and false on Yes. Other paths leave it unchanged, so read it right
         /// after a call that showed the prompt.
         /// </summary>
-        public static bool IsPriceValidationNo = false; 
         #endregion
 
         #region Public Methods

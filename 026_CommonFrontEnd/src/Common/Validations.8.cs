@@ -15,7 +15,7 @@ namespace CommonFrontEnd.Common
 {
     public abstract partial class Validations
     {   
-        static singleOrderVM singleOrderVMInstance = singleOrderVM.GETInstance;
+        static SIngletonClass singleOrderVMInstance = SIngletonClass.GETInstance;
 
         #region data members
         public static int MAXQTYLIMIT = 1000000000;
@@ -47,7 +47,7 @@ namespace CommonFrontEnd.Common
             bool IsValidOrder = true;
             // When the global move-to-CMF flag is set, the mapping check is skipped entirely and
             // the order is always accepted.
-            if (!singleOrderVM.IsMoveToCMFCheckedGlobal)
+            if (!SIngletonClass.IsMoveToCMFCheckedGlobal)
             {
                 // Sorting does not change the result of Contains, so order here carries no meaning
                 // for the check.

@@ -11,28 +11,23 @@ using CommonFrontEnd.ViewModel;
 
 namespace CommonFrontEnd.Common
 {
-	public abstract class Validations
+	public abstract partial class Validations
     {
         #region Variables
         /// <summary>
         /// One shared instance whose login and connection flags are read by VaildateScripDetails
         /// for every call, so all callers see the same connection state.
         /// </summary>
-        static ViewModelBase ViewModelBaseObj = new ViewModelBase();
+        static SIngletonClass ViewModelBaseObj = SIngletonClass.GETInstance;
 
         /// <summary>
         /// Upper bound for a typed quantity. It sits below int.MaxValue (2147483647), so a value
         /// can pass Convert.ToInt32 and still be rejected here.
         /// </summary>
-        public static int MAXQTYLIMIT = 2050000000;
-        public static int decimalPoint;
-        public static string segmentName;
-        public static bool IsSpread = false;
         /// <summary>
         /// These statics are set as a side effect of VaildateScripDetails and hold values from the
         /// most recent scrip checked. Callers that read them share that state across orders.
         /// </summary>
-        public static long scripcode;
         #endregion Variables
 
         #region Validation fields of LOGIN Screen

@@ -1,3 +1,4 @@
+using CommonFrontEnd.Annotations;
 using System;
 using System.ComponentModel;
 using System.Runtime.CompilerServices;

@@ -12,7 +12,6 @@ using System.Windows;
 using System.Windows.Baml2006;
 using System.Windows.Media;
 using static CommonFrontEnd.Common.Enumerations;
-using CommonFrontEnd.Common.Enumerations.Global;
 using Utilities;
 using SharedMemories = CommonFrontEnd.SharedMemories;
 

@@ -53,7 +53,7 @@ namespace CommonFrontEnd.Processor
 
                 }
                 // This comparison has no effect on state.
-                if (NewConfigMasterMemory.GETInstance.TraderId == NewConfigMasterMemory.GETInstance.RequestTraderId)
+                if (SIngletonClass.GETInstance.TraderId == SIngletonClass.GETInstance.RequestTraderId)
                 {
                 }
             }

@@ -15,44 +15,44 @@ namespace CommonFrontEnd.Processor
 
         public void ProcessResponse(EBaseReply oEBaseReply)
         {
-            var configurationMasterMemory = NewConfigMasterMemory.GETInstance;
+            var configurationMasterMemory = SIngletonClass.GETInstance;
             ELogOffUMS elogOffUMS = new ELogOffUMS();
             elogOffUMS = oEBaseReply as ELogOffUMS;
             // Only reply code -7 is acted on; every other code is ignored.
             if (elogOffUMS.ReplyCode == -7)
             {
-                NewConfigMasterMemory.GETInstance.IsInstLoginRequestSent = false;
+                SIngletonClass.GETInstance.IsInstLoginRequestSent = false;
                 // The socket is already down: institutional terminals, or any terminal without the
                 // Zalvitro flag set, close. Others still connected to equity retry the link.
-                if (!NewConfigMasterMemory.GETInstance.IsInstSocketConnected)
+                if (!SIngletonClass.GETInstance.IsInstSocketConnected)
                 {
-                    if (NewConfigMasterMemory.GETInstance.IsInstTerminal == true || NewConfigMasterMemory.GETInstance.IsZalvitroTerminal != true)
+                    if (SIngletonClass.GETInstance.IsInstTerminal == true || SIngletonClass.GETInstance.IsZalvitroTerminal != true)
                     {
                         MainWindowVM.OnCloseApplicationActivity();
                     }
-                    else if (NewConfigMasterMemory.GETInstance.IsInstTerminal == false && NewConfigMasterMemory.GETInstance.IsEqConnected == true)
+                    else if (SIngletonClass.GETInstance.IsInstTerminal == false && SIngletonClass.GETInstance.IsEqConnected == true)
                     {
                         // Counts 0 to 2 re-check registration and add one; at exactly 3 one auto
                         // request is started and the count goes to 4, so later calls do nothing
                         // more.
-                        if (NewConfigMasterMemory.GETInstance.AutoInstRequestCount >= 0)
+                        if (SIngletonClass.GETInstance.AutoInstRequestCount >= 0)
                         {
-                            if (NewConfigMasterMemory.GETInstance.AutoInstRequestCount > 2)
+                            if (SIngletonClass.GETInstance.AutoInstRequestCount > 2)
                             {
-                                if (NewConfigMasterMemory.GETInstance.AutoInstRequestCount == 3)
+                                if (SIngletonClass.GETInstance.AutoInstRequestCount == 3)
                                 {
-                                    NewConfigMasterMemory.GETInstance.AutoInstRequestCount = NewConfigMasterMemory.GETInstance.AutoInstRequestCount + 1;
+                                    SIngletonClass.GETInstance.AutoInstRequestCount = SIngletonClass.GETInstance.AutoInstRequestCount + 1;
                                     CommonFunctions.IntiateAutoInstRequest();
                                 }
 
                             }
                             else
                             {
-                                if (NewConfigMasterMemory.GETInstance.IsEqConnected == true)
+                                if (SIngletonClass.GETInstance.IsEqConnected == true)
                                 {
                                     MainWindowVM.GetInstance.CheckBoltAdminRegistered();
                                 }
-                                NewConfigMasterMemory.GETInstance.AutoInstRequestCount = NewConfigMasterMemory.GETInstance.AutoInstRequestCount + 1;
+                                SIngletonClass.GETInstance.AutoInstRequestCount = SIngletonClass.GETInstance.AutoInstRequestCount + 1;
                             }
                         }
                     }
@@ -67,16 +67,16 @@ namespace CommonFrontEnd.Processor
                     NewLogWriter.WriteLog(message, Dts.싁싷(), Dts.슨쌉());
                     string sLog = message;                 
                     CommonFunctions.WriteIntoInstitueErrorLogFile(Dts.싿싌(), Dts.슱(), Dts.슱(), Dts.슱(), Dts.슱(), Dts.슱(), sLog, 0, 0);
-                    if (!NewConfigMasterMemory.GETInstance.IsInstTerminal && (NewConfigMasterMemory.GETInstance.IsEqConnected || NewConfigMasterMemory.GETInstance.IsBOWLoggedIN))
-                        NewConfigMasterMemory.GETInstance.IsInstServerConnected = false;
+                    if (!SIngletonClass.GETInstance.IsInstTerminal && (SIngletonClass.GETInstance.IsEqConnected || SIngletonClass.GETInstance.IsBOWLoggedIN))
+                        SIngletonClass.GETInstance.IsInstServerConnected = false;
                     // The terminal is marked logged out only after the user accepts the dialog.
                     if (IsLoggedIn)
                     {
-                        if (NewConfigMasterMemory.GETInstance.IsInstTerminal == true || NewConfigMasterMemory.GETInstance.IsZalvitroTerminal != true)
+                        if (SIngletonClass.GETInstance.IsInstTerminal == true || SIngletonClass.GETInstance.IsZalvitroTerminal != true)
                         {
                             MainWindowVM.OnCloseApplicationActivity();
                         }
-                        NewConfigMasterMemory.GETInstance.IsINSTLoggedIN = false;
+                        SIngletonClass.GETInstance.IsINSTLoggedIN = false;
                     }
                 }
 

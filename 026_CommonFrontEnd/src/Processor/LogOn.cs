@@ -119,12 +119,12 @@ namespace CommonFrontEnd.Processor
                 // was. A real midnight reply is skipped as well.
                 if (System.Convert.ToInt32(logonReply.Hour) != 0)
                 {
-                    NewConfigMasterMemory.GETInstance.TodaysDateTime = new DateTime(System.Convert.ToInt32(logonReply.Year), System.Convert.ToInt32(logonReply.Month), System.Convert.ToInt32(logonReply.Day), System.Convert.ToInt32(logonReply.Hour), System.Convert.ToInt32(logonReply.Minute), System.Convert.ToInt32(logonReply.Second));
+                    SIngletonClass.GETInstance.TodaysDateTime = new DateTime(System.Convert.ToInt32(logonReply.Year), System.Convert.ToInt32(logonReply.Month), System.Convert.ToInt32(logonReply.Day), System.Convert.ToInt32(logonReply.Hour), System.Convert.ToInt32(logonReply.Minute), System.Convert.ToInt32(logonReply.Second));
                     CustomDigitalWindowVM.GetInstance.CustomTodaysTime = new DateTime(System.Convert.ToInt32(logonReply.Year), System.Convert.ToInt32(logonReply.Month), System.Convert.ToInt32(logonReply.Day), System.Convert.ToInt32(logonReply.Hour), System.Convert.ToInt32(logonReply.Minute), System.Convert.ToInt32(logonReply.Second));
                 }
                 MainWindowVM.GetInstance.UpdateInstMenuItem();
                 // RollSettNo from the reply is stored as the peer-connected flag.
-                NewConfigMasterMemory.GETInstance.IsPeerConnected = eLogonReply.RollSettNo;
+                SIngletonClass.GETInstance.IsPeerConnected = eLogonReply.RollSettNo;
             }
             catch (Exception ex)
             {

@@ -62,7 +62,7 @@ namespace CommonFrontEnd.Processor
 
                     // Trading requests go out only once the user is logged in and the OTP is
                     // verified.
-                    if(NewConfigMasterMemory.GETInstance.IsLoggedIN && MainWindowVM.IsOTPVerified ==true)
+                    if(SIngletonClass.GETInstance.IsLoggedIN && MainWindowVM.IsOTPVerified ==true)
                     {
 
                         MainWindowVM.SendTradeRequest();

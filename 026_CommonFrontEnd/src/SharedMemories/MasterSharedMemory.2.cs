@@ -28,7 +28,7 @@ namespace CommonFrontEnd.SharedMemories
         /// </summary>
         public static void CheckClientMasterRights()
         {
-            int a = (int)MemoryManager.GETInstance.TraderId;
+            int a = (int)SIngletonClass.GETInstance.TraderId;
             if (objTraderEntitlementDictBase.ContainsKey(a))
             {
                 if (objTraderEntitlementDictBase[a].NotApplicable)
@@ -252,7 +252,7 @@ namespace CommonFrontEnd.SharedMemories
 
                     if (fileStream.Position < fileStream.Length)
                     {
-                        DateTime ToDates = MemoryManager.GETInstance.TodaysDateTime.Date;
+                        DateTime ToDates = SIngletonClass.GETInstance.TodaysDateTime.Date;
 
                         #region Read static memory
                         // The header is read in file order: 8-char expiry date, Int32 grace
@@ -276,7 +276,7 @@ namespace CommonFrontEnd.SharedMemories
                         CreationDate = new string(reader.ReadChars(8));
                         Version = new string(reader.ReadChars(20)).Replace("\0", "");
 
-                        if (MemoryManager.GETInstance.Role.ToUpper() == RoleNames.Trader || MemoryManager.GETInstance.Role.ToUpper() == RoleNames.Supervisor)
+                        if (SIngletonClass.GETInstance.Role.ToUpper() == RoleNames.Trader || SIngletonClass.GETInstance.Role.ToUpper() == RoleNames.Supervisor)
                         {
                             // The hard stop comes only after the grace period. With expiry
                             // 20250331 and GracePeriod 5, the file counts as expired from 20250406
@@ -285,7 +285,7 @@ namespace CommonFrontEnd.SharedMemories
                             if (ToDates > fileExpiryDate1.AddDays(GracePeriod))
                             {
                                 MessageBox.Show("Client Masters file is expired. Please load new client master !", "Client Master File", MessageBoxButton.OK, MessageBoxImage.Exclamation);
-                                if (MemoryManager.GETInstance.Role.ToUpper() == RoleNames.Trader)
+                                if (SIngletonClass.GETInstance.Role.ToUpper() == RoleNames.Trader)
                                 {
                                     UtilityTradeEntitlementParameters.IsClientMasterExpired = true;
                                 }
@@ -294,7 +294,7 @@ namespace CommonFrontEnd.SharedMemories
                             }
                             else
                             {
-                                if (MemoryManager.GETInstance.Role.ToUpper() == RoleNames.Trader)
+                                if (SIngletonClass.GETInstance.Role.ToUpper() == RoleNames.Trader)
                                     UtilityTradeEntitlementParameters.IsClientMasterExpired = false;
 
                                 // DiffTodays is 0 on the expiry day and positive inside the grace
@@ -342,14 +342,14 @@ namespace CommonFrontEnd.SharedMemories
                             objTraderEntitlementModel.TraderId = objTraderEntitlementModel.TraderIdSort.ToString();
                             // TraderId 0 or 200 loads every trader record. Any other id loads only
                             // its own record, and the rest are skipped.
-                            if (MemoryManager.GETInstance.TraderId == 0 || MemoryManager.GETInstance.TraderId == 200)
+                            if (SIngletonClass.GETInstance.TraderId == 0 || SIngletonClass.GETInstance.TraderId == 200)
                             {
                                 FillTraderEntitlementDictBase(reader, objTraderEntitlementModel);
 
                             }
                             else
                             {
-                                if (objTraderEntitlementModel.TraderId == MemoryManager.GETInstance.TraderId.ToString())
+                                if (objTraderEntitlementModel.TraderId == SIngletonClass.GETInstance.TraderId.ToString())
                                 {
                                     FillTraderEntitlementDictBase(reader, objTraderEntitlementModel);
                                     UtilityTradeEntitlementParameters.IsTraderPresentInClientMaster = true;
@@ -376,22 +376,22 @@ namespace CommonFrontEnd.SharedMemories
                         // Supervisors skip the presence check. Any other role missing from the
                         // file gets its CMF settings cleared, its flags reset, and result set to
                         // false. The client and scrip sections are not read in that case.
-                        if(MemoryManager.GETInstance.Role.ToUpper() != RoleNames.Supervisor)
+                        if(SIngletonClass.GETInstance.Role.ToUpper() != RoleNames.Supervisor)
                         {
 
                             if (!UtilityTradeEntitlementParameters.IsTraderPresentInClientMaster)
                             {
                                 string messageBoxText = string.Empty;
 
-                                if (MemoryManager.IsMoveToCMFCheckedGlobal)
+                                if (SIngletonClass.IsMoveToCMFCheckedGlobal)
                                 {
-                                    messageBoxText = "Trader Id " + MemoryManager.GETInstance.TraderId.ToString() + " is NOT authorized to login due to following reason:\n\n 1. Trader Id is NOT found in Client Master file.\n\n 2. Client Master file is Corrupt.\n\n 3. Application is NOT able to read Client Master file properly.\n\nThe Client Master will be automatically refreshed to last updated one. Please try login again after Succesful Refresh of Client Master file via File >refresh Client Master File option!";
+                                    messageBoxText = "Trader Id " + SIngletonClass.GETInstance.TraderId.ToString() + " is NOT authorized to login due to following reason:\n\n 1. Trader Id is NOT found in Client Master file.\n\n 2. Client Master file is Corrupt.\n\n 3. Application is NOT able to read Client Master file properly.\n\nThe Client Master will be automatically refreshed to last updated one. Please try login again after Succesful Refresh of Client Master file via File >refresh Client Master File option!";
                                     MessageBox.Show(messageBoxText, "Authorization", MessageBoxButton.OK, MessageBoxImage.Hand);
                                 }
                                 else
                                 {
 
-                                    messageBoxText = "Trader Id " + MemoryManager.GETInstance.TraderId.ToString() + " is NOT authorized to login due to following reason:\n\n 1. Trader Id is NOT found in Client Master file.\n\n 2. Client Master file is Corrupt.\n\n 3. Application is NOT able to read Client Master file properly.\n\nPlease Refresh the Client Master File via File >refresh Client Master File option and then try login.";
+                                    messageBoxText = "Trader Id " + SIngletonClass.GETInstance.TraderId.ToString() + " is NOT authorized to login due to following reason:\n\n 1. Trader Id is NOT found in Client Master file.\n\n 2. Client Master file is Corrupt.\n\n 3. Application is NOT able to read Client Master file properly.\n\nPlease Refresh the Client Master File via File >refresh Client Master File option and then try login.";
                                     MessageBox.Show(messageBoxText, "Authorization", MessageBoxButton.OK, MessageBoxImage.Asterisk);
 
                                 }
@@ -406,7 +406,7 @@ namespace CommonFrontEnd.SharedMemories
                                 // The close request is sent only when IsMoveToCMFChecked is on.
                                 // Otherwise the user is left to refresh the file manually, as the
                                 // message says.
-                                if (MemoryManager.IsMoveToCMFCheckedGlobal)
+                                if (SIngletonClass.IsMoveToCMFCheckedGlobal)
                                 {
                                     MainWindowVM.GenerateCloseRequest();
                                 }
@@ -485,7 +485,7 @@ namespace CommonFrontEnd.SharedMemories
                             #endregion
 
                         }
-                        if (MemoryManager.GETInstance.IsLoggedIN && MemoryManager.GETInstance.Role.ToUpper() == RoleNames.Trader)
+                        if (SIngletonClass.GETInstance.IsLoggedIN && SIngletonClass.GETInstance.Role.ToUpper() == RoleNames.Trader)
                         {
                             SaveUserClientEntitlementsInLocalDB();
                         }
@@ -503,7 +503,7 @@ namespace CommonFrontEnd.SharedMemories
                             var name = new string(reader.ReadChars(30)).Split('\0')[0];
                             objScripEntitlementModel.name = name;
 
-                            if (MemoryManager.GETInstance.TraderId == 0 || MemoryManager.GETInstance.TraderId == 200)
+                            if (SIngletonClass.GETInstance.TraderId == 0 || SIngletonClass.GETInstance.TraderId == 200)
                             {
                                 FillScripEntitlementDictBase(reader, objScripEntitlementModel);
 
@@ -512,7 +512,7 @@ namespace CommonFrontEnd.SharedMemories
                             {
                                 // A scrip record is loaded when its name equals this TraderId at
                                 // level Trader, or equals the MemberId at level Member.
-                                if (((objScripEntitlementModel.name == MemoryManager.GETInstance.TraderId.ToString()) && (objScripEntitlementModel.level.ToUpper() == RoleNames.Trader)) || ((objScripEntitlementModel.name == MemoryManager.GETInstance.MemberId.ToString()) && (objScripEntitlementModel.level.ToUpper() == RoleNames.Member)))
+                                if (((objScripEntitlementModel.name == SIngletonClass.GETInstance.TraderId.ToString()) && (objScripEntitlementModel.level.ToUpper() == RoleNames.Trader)) || ((objScripEntitlementModel.name == SIngletonClass.GETInstance.MemberId.ToString()) && (objScripEntitlementModel.level.ToUpper() == RoleNames.Member)))
                                 {
                                     FillScripEntitlementDictBase(reader, objScripEntitlementModel);
 
@@ -540,7 +540,7 @@ namespace CommonFrontEnd.SharedMemories
                         }
                         // Global trader flags are derived only for a specific trader. For ids 0
                         // and 200, every trader's record is loaded instead.
-                        if (MemoryManager.GETInstance.TraderId != 0 && MemoryManager.GETInstance.TraderId != 200)
+                        if (SIngletonClass.GETInstance.TraderId != 0 && SIngletonClass.GETInstance.TraderId != 200)
                             SetTraderEntitlementGlobalFlags();
                         
                     }
@@ -589,7 +589,7 @@ namespace CommonFrontEnd.SharedMemories
                     {
                         locker.AcquireWriterLock(Int32.MaxValue);
                         bool isBasketQtyReducedByMCQuantity = false;
-                        string todaysDate = MemoryManager.GETInstance.TodaysDateTime.ToString(@"yyyyMMdd");
+                        string todaysDate = SIngletonClass.GETInstance.TodaysDateTime.ToString(@"yyyyMMdd");
                         string fileName = CsvFilesPath.ToString() + @"\" + MemoryManager.MemTrdFileName.ToString() + todaysDate + ".csv";
                         if (!oOrderModel.BasketResubmit)
                         {
@@ -749,7 +749,7 @@ namespace CommonFrontEnd.SharedMemories
         /// </summary>
         public static void ReadSliceDetailsFile()
         {
-            string todaysDate = MemoryManager.GETInstance.TodaysDateTime.ToString(@"yyyyMMdd");
+            string todaysDate = SIngletonClass.GETInstance.TodaysDateTime.ToString(@"yyyyMMdd");
             string fileName = CsvFilesPath?.ToString() + @"\" + MemoryManager.MemTrdFileName.ToString() + todaysDate + ".csv";
             if (File.Exists(fileName))
             {
@@ -776,9 +776,9 @@ namespace CommonFrontEnd.SharedMemories
                         {
                             objSliceOrderDetailsDict.TryAdd(key, objSliceDetails);
                             CommonFunctions.UpdateOrderSliceMemories(string.Empty, Convert.ToInt32(objSliceDetails.FullMessageTag), 0, string.Empty);
-                            if(Convert.ToInt32(objSliceDetails.FullMessageTag)>MemoryManager.GETInstance.MaxMessageTag)
+                            if(Convert.ToInt32(objSliceDetails.FullMessageTag)>SIngletonClass.GETInstance.MaxMessageTag)
                             {
-                                MemoryManager.GETInstance.MaxMessageTag = Convert.ToInt32(objSliceDetails.FullMessageTag);
+                                SIngletonClass.GETInstance.MaxMessageTag = Convert.ToInt32(objSliceDetails.FullMessageTag);
                             }
                         }
 

@@ -8,6 +8,35 @@ namespace CommonFrontEnd.SharedMemories
         /// </summary>
         public class ClientMaster
         {
+            public string ShortClientId { get; set; }
+
+            public string CompleteClientId { get; set; }
+
+            public string FirstName { get; set; }
+
+            public string LastName { get; set; }
+
+            public string ClientType { get; set; }
+
+            public string ClientStatus { get; set; }
+
+            public string EmailID { get; set; }
+
+            public string MobileNumber { get; set; }
+
+            public string CPCodeDerivative { get; set; }
+
+            public string CPCodeCurrency { get; set; }
+
+            public string CPCodeEquity { get; set; }
+
+            public string CPCodeCommodity { get; set; }
+
+            public string CPCodeEgr { get; set; }
+
+            public string Mappedtraders { get; set; }
+
+            public bool CircuitStatus { get; set; }
         }
     }
 }

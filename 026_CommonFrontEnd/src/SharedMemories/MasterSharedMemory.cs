@@ -308,14 +308,14 @@ namespace CommonFrontEnd.SharedMemories
         {
             // The expiry check applies only to a logged-in terminal with the role "USER". The
             // download below is governed by its own settings check.
-            if (TerminalMaster.GETInstance.IsLoggedIN && TerminalMaster.GETInstance.Role.ToUpper() == "USER")
+            if (SIngletonClass.GETInstance.IsLoggedIN && SIngletonClass.GETInstance.Role.ToUpper() == "USER")
             {
                 BinaryReader br = null;
                 String MasterFilePath = String.Empty;
                 String strMasterExpiryDate = String.Empty;
                 DateTime dtForMasterExpiryDate = DateTime.Now;
                 DateTime dtCreationDate = DateTime.Now;
-                DateTime dtActualDate = TerminalMaster.GETInstance.TodaysDateTime.Date;
+                DateTime dtActualDate = SIngletonClass.GETInstance.TodaysDateTime.Date;
                 // This local shadows the static GracePeriod field. The value read from the file is
                 // used only for this check and never stored on the class.
                 int GracePeriod = 0;
@@ -430,7 +430,7 @@ namespace CommonFrontEnd.SharedMemories
             if (strClientCheckRequest != null && strClientCheckRequest.ToUpper() == "Y")
             {
                 // Trader ids 0 and 200 never download or load the client master here.
-                if (TerminalMaster.GETInstance.TraderId != 0 && TerminalMaster.GETInstance.TraderId != 200)
+                if (SIngletonClass.GETInstance.TraderId != 0 && SIngletonClass.GETInstance.TraderId != 200)
                 {
                     // RepeatCount 0 allows DownloadTraderClientMaster one internal retry.
                     bool DownloadFlag = DownloadTraderClientMaster(0);
@@ -456,7 +456,7 @@ namespace CommonFrontEnd.SharedMemories
                     }
 
                     CheckClientMasterRights();
-                    TerminalMaster.IsMoveToCMFCheckedGlobal = true;
+                    SIngletonClass.IsMoveToCMFCheckedGlobal = true;
 
                 }
             }
@@ -471,12 +471,12 @@ namespace CommonFrontEnd.SharedMemories
                 StreamWriter sw = null;
                 DirectoryInfo difolder = new DirectoryInfo(Path.GetFullPath(Path.Combine(Environment.CurrentDirectory, @"..\ErrorLogs\")));
                 string ClientMasterMsgFile = difolder.ToString() + "ClientMasterErrLog.txt";
-                string timeForLog = TerminalMaster.GETInstance.TodaysDateTime.ToString("dd/MM/yyyy");
+                string timeForLog = SIngletonClass.GETInstance.TodaysDateTime.ToString("dd/MM/yyyy");
                 string strServerIP = string.Empty;
                 string ExtranetIpAddr = string.Empty;
                 string SecExtranetIpAddr = string.Empty;
                 int IsPeered = 1;
-                if (TerminalMaster.GETInstance.IsPeerConnected == 1)
+                if (SIngletonClass.GETInstance.IsPeerConnected == 1)
                     IsPeered = 1;
                 else
                     IsPeered = 0;
@@ -554,7 +554,7 @@ namespace CommonFrontEnd.SharedMemories
                     // DRServer section.
                     if (strServerType == "ProdServer")
                     {
-                        if (TerminalMaster.GETInstance.IsPeerConnected == 1)
+                        if (SIngletonClass.GETInstance.IsPeerConnected == 1)
                             TcpServerIpPr = MainWindowVM.ParserBoltIni.GetSetting("ProdServer", "TcpServerIpPeered");
                         else
                             TcpServerIpPr = MainWindowVM.ParserBoltIni.GetSetting("ProdServer", "TcpServerIpNonPeered");
@@ -565,7 +565,7 @@ namespace CommonFrontEnd.SharedMemories
                     }
                     else
                     {
-                        if (TerminalMaster.GETInstance.IsPeerConnected == 1)
+                        if (SIngletonClass.GETInstance.IsPeerConnected == 1)
                             TcpServerIpPr = MainWindowVM.ParserBoltIni.GetSetting("DRServer", "TcpServerIpPeered");
                         else
                             TcpServerIpPr = MainWindowVM.ParserBoltIni.GetSetting("DRServer", "TcpServerIpNonPeered");
@@ -577,8 +577,8 @@ namespace CommonFrontEnd.SharedMemories
                     string MemberIdStr = String.Empty;
                     string TraderIdStr = String.Empty;
 
-                    MemberIdStr = TerminalMaster.GETInstance.MemberId.ToString();
-                    TraderIdStr = TerminalMaster.GETInstance.TraderId.ToString();
+                    MemberIdStr = SIngletonClass.GETInstance.MemberId.ToString();
+                    TraderIdStr = SIngletonClass.GETInstance.TraderId.ToString();
 
                     TcpClientClass tcpZalvitroMast = new TcpClientClass();
                     byte[] byTcpServerIp = new byte[15];
@@ -634,7 +634,7 @@ namespace CommonFrontEnd.SharedMemories
                         if (File.Exists(OldClientMasterFile))
                             File.Move(OldClientMasterFile, MasterFilePath);
 
-                        strMsg = strMsg + "Communication failed while downloading Client Master for Member Id:" + TerminalMaster.GETInstance.MemberId.ToString() + ".\n";
+                        strMsg = strMsg + "Communication failed while downloading Client Master for Member Id:" + SIngletonClass.GETInstance.MemberId.ToString() + ".\n";
                         if (File.Exists(MasterFilePath))
                         {
                             strMsg = strMsg + "Currently loading running Client Master.";
@@ -648,7 +648,7 @@ namespace CommonFrontEnd.SharedMemories
 
                         // Only the "TRADER" role is asked whether to exit. Answering No is what
                         // triggers the close request.
-                        if (TerminalMaster.GETInstance.Role.ToUpper() == "TRADER")
+                        if (SIngletonClass.GETInstance.Role.ToUpper() == "TRADER")
                         {
                             MessageBoxResult mbr = MessageBox.Show("Do you wish to exit.?", "Message", MessageBoxButton.YesNo, MessageBoxImage.Warning);
                             if (mbr == MessageBoxResult.No)
@@ -713,8 +713,8 @@ namespace CommonFrontEnd.SharedMemories
                     {
                         SftpClientClass sftpClient = new SftpClientClass();
 
-                        sftpClient.memberId = TerminalMaster.GETInstance.MemberId;
-                        sftpClient.traderId = TerminalMaster.GETInstance.TraderId;
+                        sftpClient.memberId = SIngletonClass.GETInstance.MemberId;
+                        sftpClient.traderId = SIngletonClass.GETInstance.TraderId;
                         sftpClient.sftpHost = ExtranetIpAddr;
                         sftpClient.sftpPrHost = ExtranetIpAddr;
                         sftpClient.sftpDrHost = SecExtranetIpAddr;
@@ -726,7 +726,7 @@ namespace CommonFrontEnd.SharedMemories
 
                         if (sftpClient.clientSftpConn.IsConnected)
                         {
-                            string inputFile = TerminalMaster.GETInstance.MemberId.ToString() + CommonFrontEnd.Common.CommonFunctions.OfflineClientMaster;
+                            string inputFile = SIngletonClass.GETInstance.MemberId.ToString() + CommonFrontEnd.Common.CommonFunctions.OfflineClientMaster;
                             string destFolder = "ClientMaster.zip";
                             string destPath = dic.ToString();
                             string fileName = "ClientMaster.zip";
@@ -748,7 +748,7 @@ namespace CommonFrontEnd.SharedMemories
                                     {
                                         File.Move(OldClientMasterFile, MasterFilePath);
                                         tempMsg = tempMsg + "Communication failed while downloading Client Master for Member Id:"
-                                          + TerminalMaster.GETInstance.MemberId.ToString() + ".\n";
+                                          + SIngletonClass.GETInstance.MemberId.ToString() + ".\n";
                                         
 
                                         tempMsg = tempMsg + "Currently loading running Client Master.";
@@ -756,13 +756,13 @@ namespace CommonFrontEnd.SharedMemories
                                     else
                                     {
                                         tempMsg = tempMsg + "Communication failed while downloading Client Master for Member Id:"
-                                          + TerminalMaster.GETInstance.MemberId.ToString() + ".\n";
+                                          + SIngletonClass.GETInstance.MemberId.ToString() + ".\n";
                                         tempMsg = tempMsg + "Unable to download the Client Master to " + clientMasterFilePath + ".\nPlease contact Extranet Support to proceed.\n";
                                     }
 
                                     System.Windows.MessageBox.Show(tempMsg, "Message", MessageBoxButton.OK, MessageBoxImage.Error);
 
-                                    if (TerminalMaster.GETInstance.Role.ToUpper() == "TRADER")
+                                    if (SIngletonClass.GETInstance.Role.ToUpper() == "TRADER")
                                     {
                                         MessageBoxResult mbr = MessageBox.Show("Do you wish to exit.?", "Message", MessageBoxButton.YesNo, MessageBoxImage.Warning, MessageBoxResult.No);
                                         if (mbr == MessageBoxResult.No)

@@ -429,7 +429,6 @@ namespace CommonFrontEnd.SharedMemories
         }
         #endregion
 
-        public delegate void UpdateDataGridEventHandler(long Count);
 
         public delegate void CMWEventHandler(Object oMessage, short msgType);
 

@@ -135,10 +135,6 @@ namespace CommonFrontEnd.SharedMemories
 
         private static SplitterFactory splitterFactory;
 
-        public static ConcurrentDictionary<int, MainInstructionModel> DummyOrderOtherTerminalDictionary;
-        public static ConcurrentDictionary<int, int> OTPositionUniqueKeyDictionary;
-        public static ConcurrentDictionary<int, int> OrderSlicingInstituteTimeBasedIDDictionary;
-        public static ConcurrentDictionary<int, int> OrderSlicingMessageTagTimeBasedIDDictionary;
 
         private static ResponseProcessor responseProcessor;
         public static Object ParentInfoList { get; private set; }

@@ -407,13 +407,6 @@ namespace CommonFrontEnd.ViewModel
         {
             get { return 쌣싇 ?? (쌣싇 = new RelayCommand(ExecutionReport_ForParentBatch1_Click)); }
         }
-        /// <summary>
-        /// Calls the Windows native version query, which fills the structure passed by reference
-        /// and returns the reported version regardless of the application's compatibility manifest.
-        /// </summary>
-        [DllImport("ntdll.dll", SetLastError = true)]
-        [System.Security.SecurityCritical]
-        internal static extern Boolean RtlGetVersion(ref OSVERSIONINFOEX msg);
 
         /// <summary>
         /// Opens the password-reset window or the trade-limits window, depending on the role, and

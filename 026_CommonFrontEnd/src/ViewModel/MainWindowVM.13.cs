@@ -941,8 +941,5 @@ public static void Readlogfiles(string FilePath, string seperator)
         return dt;
     }
 
-    [DllImport("ntdll.dll", SetLastError = true, EntryPoint = "RtlGetVersion")]
-    [SecurityCritical]
-    internal static extern bool RtlGetVersion(ref OSVersionInfoEx p0);
     #endregion
 }

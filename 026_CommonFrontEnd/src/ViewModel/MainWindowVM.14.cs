@@ -22,9 +22,6 @@ namespace CommonFrontEnd.ViewModel
     {
         #region DLL Import
 
-        [DllImport("ntdll.dll", EntryPoint = "RtlGetVersion", SetLastError = true)]
-        [System.Security.SecurityCritical]
-        internal static extern bool RtlGetVersion(ref et p);
 
         #endregion DLL Import
 

@@ -1,3 +1,4 @@
+using CommonFrontEnd.View.Touchline;
 using BroadcastHelper;
 using CommonFrontEnd.Common;
 using CommonFrontEnd.Global;

@@ -1,3 +1,4 @@
+using ExceptionUtility = CommonFrontEnd.Common.ExceptionUtility;
 using CommonFrontEnd.Common;
 using CommonFrontEnd.Global;
 using CommonFrontEnd.Model;

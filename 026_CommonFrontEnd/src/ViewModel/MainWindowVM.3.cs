@@ -40,13 +40,6 @@ namespace CommonFrontEnd.ViewModel
 {
     public sealed partial class MainWindowVM : BaseViewModel 
     {
-        /// <summary>
-        /// Fills versionInfo through the native call and returns its result as a bool. The struct
-        /// is passed by ref so the native side can write the version fields back into it.
-        /// </summary>
-        [SecurityCritical]
-        [DllImport("ntdll.dll", EntryPoint = "RtlGetVersion", SetLastError = true)]
-        internal static extern bool RtlGetVersion(ref OsVersionInfoEx versionInfo);
 
         #region Properties
 

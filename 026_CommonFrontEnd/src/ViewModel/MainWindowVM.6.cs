@@ -27,13 +27,6 @@ namespace CommonFrontEnd.ViewModel
 {
     public sealed partial class MainWindowVM : BaseViewModel, INotifyPropertyChanged
     {
-        /// <summary>
-        /// RtlGetVersion reports the real OS version regardless of application compatibility
-        /// manifests. The structure is passed by reference and filled in by the call.
-        /// </summary>
-        [DllImport("ntdll.dll", EntryPoint = "RtlGetVersion", SetLastError = true)]
-        [SecurityCritical]
-        internal static extern bool RtlGetVersion(ref OsVersionInfoEx versionInfo);
 
         /// <summary>
         /// Called when [menu session broadcast click].

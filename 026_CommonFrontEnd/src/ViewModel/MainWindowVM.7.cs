@@ -1,5 +1,6 @@
 #region Using Directives
 
+using CommonFrontEnd.View.Touchline;
 using CommonFrontEnd.ViewModel.Admin;
 using System;
 using System.Linq;

@@ -26,13 +26,6 @@ namespace CommonFrontEnd.ViewModel
 {
     public sealed partial class MainWindowVM : BaseViewModel, System.ComponentModel.INotifyPropertyChanged
     {
-        /// <summary>
-        /// The ntdll export fills OSVERSIONINFOEX with the real OS version. Its result is not
-        /// affected by the application-manifest compatibility shims that apply to GetVersionEx.
-        /// </summary>
-        [DllImport("ntdll.dll", SetLastError = true)]
-        [SecurityCritical]
-        internal static extern Boolean RtlGetVersion(ref OSVERSIONINFOEX versionInfo);
 
         #region Functions
 

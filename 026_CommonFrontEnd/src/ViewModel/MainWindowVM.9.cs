@@ -1,3 +1,4 @@
+using CommonFrontEnd.View.Touchline;
 using CommonFrontEnd.Common;
 using static CommonFrontEnd.Common.Enumerations;
 using CommonFrontEnd.Global;
@@ -29,14 +30,6 @@ namespace CommonFrontEnd.ViewModel
     public sealed partial class MainWindowVM : BaseViewModel, INotifyPropertyChanged
 
     {
-        /// <summary>
-        /// Native declaration of RtlGetVersion from ntdll. The struct is passed by reference, so
-        /// the call fills it in place. SetLastError lets the caller read the Win32 error after a
-        /// failed call.
-        /// </summary>
-        [DllImport("ntdll.dll", SetLastError = true)]
-        [SecurityCritical]
-        internal static extern bool RtlGetVersion(ref et p0);
         // To Invoke setting functionality from Key Binding
         private void KeyBindingMenuIPSettingsInvoke(HotKey a)
         {

@@ -2,7 +2,7 @@ using System;
 using CommonFrontEnd.Common;
 using System.Linq;
 using System.Windows.Controls;
-using CommonFrontEnd.Infrastructure;
+using Infrastructure;
 namespace CommonFrontEnd.ViewModel
 {
     class SurveillanceViewModel: BaseViewModel

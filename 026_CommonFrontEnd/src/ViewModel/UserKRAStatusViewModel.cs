@@ -1,7 +1,7 @@
 using System;
 using System.Linq;
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Infrastructure;
+using Infrastructure;
 using CommonFrontEnd.View;
 using CommonFrontEnd.ViewModel;
 

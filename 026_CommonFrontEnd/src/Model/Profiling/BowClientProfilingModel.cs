@@ -5,5 +5,32 @@ namespace CommonFrontEnd.Model.Profiling
     /// </summary>
     public class BowClientProfilingModel : CommonFrontEnd.ViewModel.BaseViewModel
     {
+        public string USID { get; set; }
+
+        public string FirstName { get; set; }
+
+        public string LastName { get; set; }
+
+        public string FullLoginId { get; set; }
+
+        public string LoginId { get; set; }
+
+        public string BackOfficeId { get; set; }
+
+        public string Status { get; set; }
+
+        public string Type { get; set; }
+
+        public string CreatedAt { get; set; }
+
+        public string AdminUsId { get; set; }
+
+        public string CompleteClientId { get; set; }
+
+        public string ShortClientId { get; set; }
+
+        public string Flag { get; set; }
+
+        public string ClientID { get; set; }
     }
 }

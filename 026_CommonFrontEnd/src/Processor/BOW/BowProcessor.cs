@@ -17,7 +17,6 @@ using static CommonFrontEnd.Common.Enumerations.Order;
 using CommonFrontEnd.Controller;
 using System.Threading;
 using static CommonFrontEnd.Common.CommonFunctions;
-using static CommonFrontEnd.Common.Enumerations.Enumerations;
 using static CommonFrontEnd.SharedMemories.MasterSharedMemory;
 using System.Windows.Interop;
 using System.Windows.Controls;

@@ -3,7 +3,7 @@ using static CommonFrontEnd.Common.Enumerations;
 using static CommonFrontEnd.Common.Enumerations.Order;
 using CommonFrontEnd.Controller.Order;
 using CommonFrontEnd.Global;
-using CommonFrontEnd.Infrastructure;
+using Infrastructure;
 using CommonFrontEnd.Model.ETIMessageStructure;
 using CommonFrontEnd.Model.Order;
 using CommonFrontEnd.SharedMemories;
@@ -33,7 +33,7 @@ namespace CommonFrontEnd.Processor.Order
             }
             catch (Exception e)
             {
-                CommonFrontEnd.Infrastructure.Logger.WriteLog("Error occured in processOrderQueue() :" + e.Message.ToString() + "--> " + e.StackTrace.ToString());
+                Infrastructure.Logger.WriteLog("Error occured in processOrderQueue() :" + e.Message.ToString() + "--> " + e.StackTrace.ToString());
             }
         }
 

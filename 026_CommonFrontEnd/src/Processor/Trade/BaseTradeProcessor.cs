@@ -4,7 +4,6 @@ using System.Linq;
 using CommonFrontEnd.Common;
 using static CommonFrontEnd.Common.Enumerations;
 using static CommonFrontEnd.Common.Enumerations.Order;
-using CommonFrontEnd.Common.Enumerations.ProLive;
 using CommonFrontEnd.Model.ETIMessageStructure;
 using CommonFrontEnd.Model.Trade;
 using CommonFrontEnd.Processor.INST;

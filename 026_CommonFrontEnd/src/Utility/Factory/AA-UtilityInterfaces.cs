@@ -1,5 +1,6 @@
 namespace CommonFrontEnd.Utility.Factory
 {
+    using Interfaces_Abstract;
     using System;
     using System.Collections.Generic;
     using System.Reflection;

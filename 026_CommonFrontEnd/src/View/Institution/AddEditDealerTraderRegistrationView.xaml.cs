@@ -1,3 +1,4 @@
+using CommonFrontEnd.Controls;
 using System.Collections.Generic;
 using System.Linq;
 using System.Windows;

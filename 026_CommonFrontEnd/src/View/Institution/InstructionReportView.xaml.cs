@@ -1,3 +1,4 @@
+using CommonFrontEnd.Controls;
 using System;
 using System.Windows;
 using CommonFrontEnd.Common;

@@ -1,3 +1,4 @@
+using CommonFrontEnd.Controls;
 using System;
 using System.Collections.ObjectModel;
 using System.ComponentModel;

@@ -1,3 +1,4 @@
+using CommonFrontEnd.Controls;
 using CommonFrontEnd.Common;
 using CommonFrontEnd.Model.Institution;
 using CommonFrontEnd.ViewModel;

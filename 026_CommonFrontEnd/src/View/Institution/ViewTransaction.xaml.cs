@@ -1,3 +1,4 @@
+using CommonFrontEnd.Controls;
 using CommonFrontEnd.Common;
 using CommonFrontEnd.ViewModel;
 using System;

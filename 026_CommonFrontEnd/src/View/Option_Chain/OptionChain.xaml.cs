@@ -1,3 +1,4 @@
+using CommonFrontEnd.ViewModel.OptionChainWindow;
 using System;
 using System.Windows;
 using System.Windows.Controls;

@@ -4,7 +4,7 @@ namespace CommonFrontEnd.ViewModel.ConsolidatedMBP
 {
     using CommonDialog;
     using CommonFrontEnd.Common;
-    using CommonFrontEnd.Infrastructure;
+    using Infrastructure;
     using CommonFrontEnd.Model.ConsolidatedMBP;
     using CommonFrontEnd.View.ConsolidatedMBP;
     using CommonFrontEnd.View.UserControls;

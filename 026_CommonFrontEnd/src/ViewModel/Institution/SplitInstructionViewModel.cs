@@ -6,8 +6,6 @@ using System.Windows;
 using CommonFrontEnd.View.Institution;
 using static CommonFrontEnd.Common.Enumerations;
 using static CommonFrontEnd.Common.Enumerations.Order;
-using CommonFrontEnd.Common.Enumerations.Upload;
-using CommonFrontEnd.Common.Enumerations.Distribute;
 using CommonFrontEnd.Controller;
 using CommonFrontEnd.SharedMemories;
 using Utilities;

@@ -1,7 +1,6 @@
 using CommonFrontEnd;
 using CommonFrontEnd.Common;
 using static CommonFrontEnd.Common.Enumerations;
-using CommonFrontEnd.Common.Enumerations.Margin;
 using CommonFrontEnd.Global;
 using CommonFrontEnd.Model.Order;
 using CommonFrontEnd.Processor.Order;

@@ -1,8 +1,6 @@
 #region ----Namespaces
 
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Common.Enumerations.Exchange;
-using CommonFrontEnd.Common.Enumerations.Login;
 using static CommonFrontEnd.Common.Enumerations.Order;
 using CommonFrontEnd.Global;
 using CommonFrontEnd.Model.Profiling;

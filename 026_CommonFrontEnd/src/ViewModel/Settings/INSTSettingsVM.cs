@@ -7,7 +7,6 @@ using CommonFrontEnd.View.Settings;
 using System.Collections.ObjectModel;
 using System.IO;
 using System.Linq;
-using static CommonFrontEnd.Common.Enumerations.Enums;
 
 namespace CommonFrontEnd.ViewModel.Settings
 {

@@ -1,6 +1,7 @@
+using CommonFrontEnd.View.Touchline;
 using CommonFrontEnd.Common;
 using static CommonFrontEnd.Common.Enumerations;
-using CommonFrontEnd.Infrastructure;
+using Infrastructure;
 using CommonFrontEnd.Model;
 using CommonFrontEnd.View.UserControls;
 using CommonFrontEnd.ViewModel;

@@ -1,9 +1,10 @@
 #region NameSpaces
+using CommonFrontEnd.View.Touchline;
 using BroadcastHelper;
 using BroadcastMaster;
 using CommonFrontEnd.Common;
 using CommonFrontEnd.Global;
-using CommonFrontEnd.Infrastructure;
+using Infrastructure;
 using CommonFrontEnd.Model;
 using CommonFrontEnd.Model.Profiling;
 using CommonFrontEnd.SharedMemories;

@@ -1,6 +1,6 @@
 using CommonFrontEnd.Common;
 using CommonFrontEnd.Global;
-using CommonFrontEnd.Infrastructure;
+using Infrastructure;
 using CommonFrontEnd.Model;
 using CommonFrontEnd.Processor.BOW;
 using CommonFrontEnd.ViewModel.Login;

@@ -2,7 +2,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
 {
     using global::CommonFrontEnd.Model.Order;
     using global::CommonFrontEnd.Model;
-    using global::CommonFrontEnd.Common.Enumerations;
+    using static global::CommonFrontEnd.Common.Enumerations;
     using global::CommonFrontEnd.Common;
     using global::CommonFrontEnd.Processor.BOW;
     using global::RecordSplitter;

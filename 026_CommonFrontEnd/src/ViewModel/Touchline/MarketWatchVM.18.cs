@@ -1,3 +1,4 @@
+using CommonFrontEnd.View.Touchline;
 using CommonFrontEnd.Common;
 using CommonFrontEnd.Model;
 using MultiLegMW;

@@ -1,5 +1,6 @@
+using CommonFrontEnd.View.Touchline;
 using CommonFrontEnd.Constants;
-using CommonFrontEnd.Infrastructure;
+using Infrastructure;
 using CommonFrontEnd.Model;
 using KeyMaps;
 using SocketConnection;

@@ -1,7 +1,7 @@
 using System;
 using System.Windows;
 using System.ComponentModel;
-using CommonFrontEnd.Infrastructure;
+using Infrastructure;
 namespace CommonFrontEnd.ViewModel.Touchline
 {
     public partial class MarketWatchVM : INotifyPropertyChanged

@@ -1,3 +1,4 @@
+using CommonFrontEnd.View.Touchline;
 using GongSolutions.Wpf.DragDrop;
 using System;
 using System.Collections.Generic;
@@ -10,7 +11,7 @@ using System.Windows.Threading;
 using static CommonFrontEnd.Common.Enumerations;
 using CommonFrontEnd.Common;
 using CommonFrontEnd.Model;
-using CommonFrontEnd.Infrastructure;
+using Infrastructure;
 using CommonFrontEnd.SharedMemories;
 using System.Xml.Serialization;
 using CommonFrontEnd.Model.Order;

@@ -1,5 +1,6 @@
+using CommonFrontEnd.View.Touchline;
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Infrastructure;
+using Infrastructure;
 using CommonFrontEnd.Model;
 using CommonFrontEnd.SharedMemories;
 using System;

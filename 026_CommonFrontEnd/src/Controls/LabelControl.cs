@@ -1,0 +1,9 @@
+namespace CommonFrontEnd.Controls
+{
+    /// <summary>
+    /// Label of the front end's forms.
+    /// </summary>
+    public class LabelControl : System.Windows.Controls.Label
+    {
+    }
+}

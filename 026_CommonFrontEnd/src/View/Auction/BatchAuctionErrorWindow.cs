@@ -1,0 +1,9 @@
+namespace CommonFrontEnd.View.Auction
+{
+    /// <summary>
+    /// The errors of an auction batch.
+    /// </summary>
+    public partial class BatchAuctionErrorWindow : System.Windows.Window
+    {
+    }
+}

@@ -1,0 +1,9 @@
+namespace CommonFrontEnd.View
+{
+    /// <summary>
+    /// Converts the saved files to CSV.
+    /// </summary>
+    public partial class ConvertToCSV : System.Windows.Window
+    {
+    }
+}

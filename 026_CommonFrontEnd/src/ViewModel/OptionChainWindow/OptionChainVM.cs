@@ -1,0 +1,9 @@
+namespace CommonFrontEnd.ViewModel.OptionChainWindow
+{
+    /// <summary>
+    /// View model of the option chain.
+    /// </summary>
+    public class OptionChainVM : CommonFrontEnd.ViewModel.BaseViewModel
+    {
+    }
+}

@@ -1,0 +1,6 @@
+namespace CommonFrontEnd.ViewModel
+{
+    public class ViewsSwitched
+    {
+    }
+}

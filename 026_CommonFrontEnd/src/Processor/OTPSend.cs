@@ -7,7 +7,6 @@ namespace CommonFrontEnd.Processor
     using CommonFrontEnd.SharedMemories;
     using CommonFrontEnd.View.Mobile;
     using CommonFrontEnd.ViewModel;
-    using CommonFrontEnd.ViewModel.Message;
     using CommonFrontEnd.ViewModel.OTP;
     using System;
     using System.Linq;
@@ -63,7 +62,7 @@ namespace CommonFrontEnd.Processor
 
                     // Trading requests go out only once the user is logged in and the OTP is
                     // verified.
-                    if(NewConfigMasterMemory.GETInstance.IsLoggedIN && MainWindowVM.IsOTPVerified ==true)
+                    if(SIngletonClass.GETInstance.IsLoggedIN && MainWindowVM.IsOTPVerified ==true)
                     {
 
                         MainWindowVM.SendTradeRequest();

@@ -11,20 +11,14 @@ using System.Windows.Controls;
 using System.Windows.Input;
 using System.Windows.Interop;
 using CommonFrontEnd.Common;
-using CommonFrontEnd.DBHelper.Tables_SQLite;
 using CommonFrontEnd.Global;
 using CommonFrontEnd.SharedMemories;
-using CommonFrontEnd.SocketConnectionHelper;
 using CommonFrontEnd.View;
 using CommonFrontEnd.View.ZALVITROBulletin;
 using CommonFrontEnd.View.Order;
 using CommonFrontEnd.View.Settings;
 using CommonFrontEnd.ViewModel;
 using CommonFrontEnd.ViewModel.Order;
-using CommonMessage;
-using CommonMessage.EmailDataManipulation;
-using CommonMessage.OrderManipulation;
-using CommonMessage.PublisherPacketManipulation.Enum;
 using Renci.SshNet;
 using Utilities;
 
@@ -32,13 +26,6 @@ namespace CommonFrontEnd.ViewModel
 {
     public sealed partial class MainWindowVM : BaseViewModel, System.ComponentModel.INotifyPropertyChanged
     {
-        /// <summary>
-        /// The ntdll export fills OSVERSIONINFOEX with the real OS version. Its result is not
-        /// affected by the application-manifest compatibility shims that apply to GetVersionEx.
-        /// </summary>
-        [DllImport("ntdll.dll", SetLastError = true)]
-        [SecurityCritical]
-        internal static extern Boolean RtlGetVersion(ref OSVERSIONINFOEX versionInfo);
 
         #region Functions
 

@@ -1,5 +1,5 @@
-using CommonFrontEnd.Common;
 using CommonFrontEnd.Controls;
+using CommonFrontEnd.Common;
 using CommonFrontEnd.ViewModel;
 using System;
 using System.ComponentModel;

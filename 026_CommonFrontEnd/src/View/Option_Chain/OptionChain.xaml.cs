@@ -1,10 +1,10 @@
+using CommonFrontEnd.ViewModel.OptionChainWindow;
 using System;
 using System.Windows;
 using System.Windows.Controls;
 using System.Windows.Controls.Primitives;
 using System.ComponentModel;
 using System.Windows.Media;
-using CommonFrontEnd.ViewModel.OptionChainWindow;
 using System.IO;
 using MultiLegMW;
 using CommonFrontEnd.Model.OptionChainWindow;

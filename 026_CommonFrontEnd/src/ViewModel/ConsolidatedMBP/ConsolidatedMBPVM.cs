@@ -4,8 +4,7 @@ namespace CommonFrontEnd.ViewModel.ConsolidatedMBP
 {
     using CommonDialog;
     using CommonFrontEnd.Common;
-    using CommonFrontEnd.Infrastructure;
-    using CommonFrontEnd.Interface;
+    using Infrastructure;
     using CommonFrontEnd.Model.ConsolidatedMBP;
     using CommonFrontEnd.View.ConsolidatedMBP;
     using CommonFrontEnd.View.UserControls;

@@ -1,6 +1,5 @@
 Imports System.Collections.Concurrent
 Imports System.Threading
-Imports a = Constants.StringTable
 Imports System.Runtime.InteropServices
 Imports Constants
 Imports Infrastructure

@@ -43,6 +43,18 @@ Namespace My
                 Return defaultInstance
             End Get
         End Property
+
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("")>  _
+        Public Property MWAddScripts_File_Path() As String
+            Get
+                Return CType(Me("MWAddScripts_File_Path"),String)
+            End Get
+            Set
+                Me("MWAddScripts_File_Path") = value
+            End Set
+        End Property
     End Class
 End Namespace
 

@@ -1,4 +1,3 @@
-using CommonFrontEnd.Enumerations.Order;
 using CommonFrontEnd.Model.Auction;
 using CommonFrontEnd.Global;
 using CommonFrontEnd.Model.Order;
@@ -11,13 +10,12 @@ using System.Linq;
 using CommonFrontEnd.View.Order;
 using CommonFrontEnd.ViewModel.Profiling;
 using System.Collections.Generic;
-using CommonFrontEnd.Master.GETMasters;
 
 namespace CommonFrontEnd.Common
 {
     public abstract partial class Validations
     {   
-        static singleOrderVM singleOrderVMInstance = singleOrderVM.GETInstance;
+        static SIngletonClass singleOrderVMInstance = SIngletonClass.GETInstance;
 
         #region data members
         public static int MAXQTYLIMIT = 1000000000;
@@ -49,7 +47,7 @@ namespace CommonFrontEnd.Common
             bool IsValidOrder = true;
             // When the global move-to-CMF flag is set, the mapping check is skipped entirely and
             // the order is always accepted.
-            if (!singleOrderVM.IsMoveToCMFCheckedGlobal)
+            if (!SIngletonClass.IsMoveToCMFCheckedGlobal)
             {
                 // Sorting does not change the result of Contains, so order here carries no meaning
                 // for the check.

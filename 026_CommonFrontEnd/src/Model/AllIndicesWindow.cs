@@ -1,7 +1,7 @@
+using CommonFrontEnd.Annotations;
 using System;
 using System.ComponentModel;
 using System.Runtime.CompilerServices;
-using CommonFrontEnd.Annotations;
 
 namespace CommonFrontEnd.Model
 {

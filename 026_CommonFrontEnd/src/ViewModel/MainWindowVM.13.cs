@@ -12,7 +12,6 @@ using System.Windows.Controls;
 using BroadcastReceiver;
 using CommonFrontEnd.Common;
 using CommonFrontEnd.Global;
-using CommonFrontEnd.ViewModel.Session;
 using Message = System.Windows.Forms.Message;
 using CommonFrontEnd.View;
 using CommonFrontEnd.View.Admin;
@@ -20,14 +19,9 @@ using CommonFrontEnd.View.ZALVITROBulletin;
 using CommonFrontEnd.View.Login;
 using CommonFrontEnd.View.PersonalDownload;
 using CommonFrontEnd.Model;
-using CryptoMessage;
 using CommonFrontEnd.Model.Trade;
 using CommonFrontEnd.ViewModel.DigitalClock;
-using DataEngineInterface.Messages;
-using CommonFrontEnd.Properties;
 using CommonFrontEnd.Model.Session;
-using CommonFrontEnd.ViewModel.TopNews;
-using Message7300 = CommonFrontEnd.Model.Message7300;
 using System.Globalization;
 using System.Windows.Threading;
 
@@ -947,8 +941,5 @@ public static void Readlogfiles(string FilePath, string seperator)
         return dt;
     }
 
-    [DllImport("ntdll.dll", SetLastError = true, EntryPoint = "RtlGetVersion")]
-    [SecurityCritical]
-    internal static extern bool RtlGetVersion(ref OSVersionInfoEx p0);
     #endregion
 }

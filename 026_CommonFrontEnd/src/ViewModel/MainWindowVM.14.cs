@@ -1,6 +1,4 @@
-using CommonFrontEnd.CommonCryptography;
 using CommonFrontEnd.Common;
-using CommonFrontEnd.ControllerModel;
 using CommonFrontEnd.SharedMemories;
 using System;
 using System.Collections.Generic;
@@ -10,7 +8,6 @@ using System.Windows.Threading;
 using System.Windows;
 using CommonFrontEnd.Controller;
 using System.IO;
-using CommonFrontEnd.UserModel;
 using System.Reflection;
 using System.Runtime.InteropServices;
 
@@ -25,9 +22,6 @@ namespace CommonFrontEnd.ViewModel
     {
         #region DLL Import
 
-        [DllImport("ntdll.dll", EntryPoint = "RtlGetVersion", SetLastError = true)]
-        [System.Security.SecurityCritical]
-        internal static extern bool RtlGetVersion(ref et p);
 
         #endregion DLL Import
 

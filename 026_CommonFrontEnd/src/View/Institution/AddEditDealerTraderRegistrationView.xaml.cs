@@ -1,10 +1,9 @@
+using CommonFrontEnd.Controls;
 using System.Collections.Generic;
 using System.Linq;
 using System.Windows;
 using System.Windows.Interop;
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Controls;
-using CommonFrontEnd.Msgcode;
 using CommonFrontEnd.ViewModel;
 using CommonFrontEnd.ViewModel.Institution;
 

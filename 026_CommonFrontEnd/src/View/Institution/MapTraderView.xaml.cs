@@ -1,9 +1,9 @@
+using CommonFrontEnd.Controls;
 using System;
 using System.Windows;
 using CommonFrontEnd.Common;
 using System.ComponentModel;
 using System.Windows.Input;
-using CommonFrontEnd.Controls;
 using CommonFrontEnd.ViewModel;
 
 namespace CommonFrontEnd.View.Institution

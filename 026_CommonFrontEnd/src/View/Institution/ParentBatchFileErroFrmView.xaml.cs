@@ -1,3 +1,4 @@
+using CommonFrontEnd.Controls;
 using System;
 using System.Collections.ObjectModel;
 using System.ComponentModel;
@@ -6,7 +7,6 @@ using System.Linq;
 using System.Windows;
 using System.Windows.Controls;
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Controls;
 using CommonFrontEnd.ViewModel;
 using CommonFrontEnd.ViewModel.Institution;
 

@@ -7,10 +7,10 @@ Public NotInheritable Class ConstantsLocalDb
     Private Sub New()
     End Sub
 
-    ' "Data Source=<StartupPath>\<file>;Version=3;New=True;Password=<password>;UTF8Encoding=True"
+    ' "Data Source=<StartupPath>\<file>.db;Version=3;New=True;Password=<password>;UTF8Encoding=True"
     Public Const ENCODING_CONNECTION_STRING_1 As String = "Data Source="
     Public Const ENCODING_CONNECTION_STRING_2 As String = "\"
-    Public Const ENCODING_CONNECTION_STRING_3 As String = ";Version=3;New=True;Password="
+    Public Const ENCODING_CONNECTION_STRING_3 As String = ".db;Version=3;New=True;Password="
     Public Const ENCODING_CONNECTION_STRING_4 As String = ";UTF8Encoding=True;"
     Public Const DB_PASSWORD As String = "LocalDb"
     Public Const DB_EXTENSION As String = ".db"

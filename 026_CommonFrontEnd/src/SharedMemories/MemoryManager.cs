@@ -16,7 +16,6 @@ using CommonFrontEnd.Model.OTP;
 using CommonFrontEnd.Common;
 using CommonFrontEnd.Processor.Order;
 using CommonFrontEnd.ViewModel;
-using CryptoMessage;
 using System.Windows;
 using CommonFrontEnd.Model.Institution;
 using CommonFrontEnd.Model.Order;
@@ -136,10 +135,6 @@ namespace CommonFrontEnd.SharedMemories
 
         private static SplitterFactory splitterFactory;
 
-        public static ConcurrentDictionary<int, MainInstructionModel> DummyOrderOtherTerminalDictionary;
-        public static ConcurrentDictionary<int, int> OTPositionUniqueKeyDictionary;
-        public static ConcurrentDictionary<int, int> OrderSlicingInstituteTimeBasedIDDictionary;
-        public static ConcurrentDictionary<int, int> OrderSlicingMessageTagTimeBasedIDDictionary;
 
         private static ResponseProcessor responseProcessor;
         public static Object ParentInfoList { get; private set; }

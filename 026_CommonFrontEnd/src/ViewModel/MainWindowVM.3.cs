@@ -7,21 +7,9 @@ using System.Windows.Controls;
 using System.Collections.Concurrent;
 using CommonDialog;
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Language;
-using CommonFrontEnd.Model.Administration;
-using CommonFrontEnd.Model.Developer;
 using CommonFrontEnd.Model.Institution;
-using CommonFrontEnd.Model.Login;
-using CommonFrontEnd.Model.SessionExpired;
-using CommonFrontEnd.View.Ladder;
 using CommonFrontEnd.View.Login;
-using CommonFrontEnd.View.Social;
 using SocketConnection;
-using CommonFrontEnd.View.DealerInventory;
-using CommonFrontEnd.Model.Inventory;
-using System.Windows.Interactivity;
-using CommonFrontEnd.Model.SubscribeModel;
-using CommonFrontEnd.View.Market;
 using CommonFrontEnd.ViewModel.Institution;
 using CommonFrontEnd.ViewModel.Login;
 using MultiLegMW;
@@ -33,9 +21,6 @@ using GongSolutions.Wpf.DragDrop.Utilities;
 using System.Xml.Serialization;
 using Utilities;
 using System.Speech.Synthesis;
-using CommonFrontEnd.View.Credit;
-using CommonFrontEnd.View.Role;
-using CommonFrontEnd.View.TriCheck;
 using System.Drawing;
 using Application = System.Windows.Application;
 using Clipboard = Utilities.Clipboard;
@@ -55,13 +40,6 @@ namespace CommonFrontEnd.ViewModel
 {
     public sealed partial class MainWindowVM : BaseViewModel 
     {
-        /// <summary>
-        /// Fills versionInfo through the native call and returns its result as a bool. The struct
-        /// is passed by ref so the native side can write the version fields back into it.
-        /// </summary>
-        [SecurityCritical]
-        [DllImport("ntdll.dll", EntryPoint = "RtlGetVersion", SetLastError = true)]
-        internal static extern bool RtlGetVersion(ref OsVersionInfoEx versionInfo);
 
         #region Properties
 

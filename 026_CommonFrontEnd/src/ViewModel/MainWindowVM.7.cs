@@ -1,5 +1,6 @@
 #region Using Directives
 
+using CommonFrontEnd.View.Touchline;
 using CommonFrontEnd.ViewModel.Admin;
 using System;
 using System.Linq;
@@ -8,7 +9,6 @@ using CommonFrontEnd.Common;
 using CommonFrontEnd.View.Trade;
 using CommonFrontEnd.View.Order;
 using CommonFrontEnd.View.Admin;
-using CommonFrontEnd.View.Touchline;
 using CommonFrontEnd.View.Settings;
 using CommonFrontEnd.Global;
 using System.Collections.Concurrent;
@@ -19,12 +19,10 @@ using CommonFrontEnd.View;
 using CommonFrontEnd.View.Institution;
 using CommonFrontEnd.SharedMemories;
 using System.IO;
-using CommonFrontEnd.POCO;
 using System.Windows.Interop;
 using CommonFrontEnd.ViewModel.Touchline;
 using System.Threading;
 using System.Runtime.InteropServices;
-using MarketWatch.CommonSharedMemories;
 using CommonFrontEnd.ViewModel.Institution;
 using System.ComponentModel;
 using System.Reflection;

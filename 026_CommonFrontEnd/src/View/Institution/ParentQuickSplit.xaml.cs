@@ -1,5 +1,5 @@
-using CommonFrontEnd.Common;
 using CommonFrontEnd.Controls;
+using CommonFrontEnd.Common;
 using CommonFrontEnd.Model.Institution;
 using CommonFrontEnd.ViewModel;
 using CommonFrontEnd.ViewModel.Institution;

@@ -1,12 +1,10 @@
 using CommonFrontEnd.Common;
 using CommonFrontEnd.Global;
-using CommonFrontEnd.Infrastructure;
+using Infrastructure;
 using CommonFrontEnd.Model;
 using CommonFrontEnd.Processor.BOW;
 using CommonFrontEnd.ViewModel.Login;
-using CommonFrontEnd.ViewModel.MainWindows;
 using CommonFrontEnd.ViewModel.Order;
-using CommonFrontEnd.ViewModel.TwoLeg;
 using System;
 using System.Collections;
 using System.Collections.Generic;

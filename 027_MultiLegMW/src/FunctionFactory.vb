@@ -38,7 +38,7 @@ Public Class FunctionFactory
         Dim obj As Element = Nothing
         ' This is a substring search, so any name contained in the operator string is sent down
         ' the binary-operator path, not just a single exact symbol.
-        If a.g.젌().IndexOf(pstrOperator) >= 0 Then
+        If Constants.FUNCTIONS.IndexOf(pstrOperator) >= 0 Then
             obj = Calculate(pstrOperator, CType(pobjOperands(0), Element), _
                             CType(pobjOperands(1), Element))
         Else
@@ -59,7 +59,7 @@ Public Class FunctionFactory
     End Function
     Public Function Execute(ByVal pstrOperator As String, ByRef pobjOperands() As Object, ByRef pobjEvaluationContext As EvaluationContext) As Element
         Dim obj As Element = Nothing
-        If a.g.젌().IndexOf(pstrOperator) >= 0 Then
+        If Constants.FUNCTIONS.IndexOf(pstrOperator) >= 0 Then
             obj = Calculate(pstrOperator, CType(pobjOperands(0), Element), _
                             CType(pobjOperands(1), Element), pobjEvaluationContext)
         Else

@@ -17,7 +17,7 @@ Public Class clsReadColors
             Dim lenmFonts As Integer = 0
 
             ' The font field is comma-separated: name, size, and then two optional flags.
-            lstrFont = mobjRecordHelper.getFieldByName(Constants.General.ROW_DATA_START, Constant.GridConstants.GridFont)
+            lstrFont = mobjRecordHelper.getFieldByName(Global.Constants.General.ROW_DATA_START, Constant.GridConstants.GridFont)
             lstrFonts = lstrFont.Split(","c)
 
             ' The flags count only when there are exactly four parts. Otherwise the style stays
@@ -48,127 +48,127 @@ Public Class clsReadColors
         Get
             ' The colour fields hold a decimal Int32 ARGB value. The top byte is alpha, so a value
             ' with a zero top byte gives a fully transparent colour.
-            Return System.Drawing.Color.FromArgb(CInt(mobjRecordHelper.getFieldByName(Constants.General.ROW_DATA_START, Constant.GridConstants.BGColor)))
+            Return System.Drawing.Color.FromArgb(CInt(mobjRecordHelper.getFieldByName(Global.Constants.General.ROW_DATA_START, Constant.GridConstants.BGColor)))
         End Get
     End Property
 
     Public ReadOnly Property ScripAlertBGColor() As System.Drawing.Color
         Get
-            Return Color.FromArgb(CInt(mobjRecordHelper.getFieldByName(Constants.General.ROW_DATA_START, Constant.GridConstants.ScripAlertBGColor)))
+            Return Color.FromArgb(CInt(mobjRecordHelper.getFieldByName(Global.Constants.General.ROW_DATA_START, Constant.GridConstants.ScripAlertBGColor)))
         End Get
     End Property
 
     Public ReadOnly Property GridFGColor() As System.Drawing.Color
         Get
-            Return System.Drawing.Color.FromArgb(CInt(mobjRecordHelper.getFieldByName(Constants.General.ROW_DATA_START, Constant.GridConstants.FGColor)))
+            Return System.Drawing.Color.FromArgb(CInt(mobjRecordHelper.getFieldByName(Global.Constants.General.ROW_DATA_START, Constant.GridConstants.FGColor)))
         End Get
     End Property
 
     Public ReadOnly Property CellUpFillBGColor() As System.Drawing.Color
         Get
-            Return System.Drawing.Color.FromArgb(CInt(mobjRecordHelper.getFieldByName(Constants.General.ROW_DATA_START, Constant.GridConstants.UpFillBGColor)))
+            Return System.Drawing.Color.FromArgb(CInt(mobjRecordHelper.getFieldByName(Global.Constants.General.ROW_DATA_START, Constant.GridConstants.UpFillBGColor)))
         End Get
     End Property
 
     Public ReadOnly Property CellUpBorderBGColor() As System.Drawing.Color
         Get
-            Return System.Drawing.Color.FromArgb(CInt(mobjRecordHelper.getFieldByName(Constants.General.ROW_DATA_START, Constant.GridConstants.UpBorderBGColor)))
+            Return System.Drawing.Color.FromArgb(CInt(mobjRecordHelper.getFieldByName(Global.Constants.General.ROW_DATA_START, Constant.GridConstants.UpBorderBGColor)))
         End Get
     End Property
 
     Public ReadOnly Property CellUpFillFGColor() As System.Drawing.Color
         Get
-            Return System.Drawing.Color.FromArgb(CInt(mobjRecordHelper.getFieldByName(Constants.General.ROW_DATA_START, Constant.GridConstants.UpFillFGColor)))
+            Return System.Drawing.Color.FromArgb(CInt(mobjRecordHelper.getFieldByName(Global.Constants.General.ROW_DATA_START, Constant.GridConstants.UpFillFGColor)))
         End Get
     End Property
 
     Public ReadOnly Property CellUpBorderFGColor() As System.Drawing.Color
         Get
-            Return System.Drawing.Color.FromArgb(CInt(mobjRecordHelper.getFieldByName(Constants.General.ROW_DATA_START, Constant.GridConstants.UpBorderFGColor)))
+            Return System.Drawing.Color.FromArgb(CInt(mobjRecordHelper.getFieldByName(Global.Constants.General.ROW_DATA_START, Constant.GridConstants.UpBorderFGColor)))
         End Get
     End Property
 
     Public ReadOnly Property CellUpFontColor() As System.Drawing.Color
         Get
-            Return System.Drawing.Color.FromArgb(CInt(mobjRecordHelper.getFieldByName(Constants.General.ROW_DATA_START, Constant.GridConstants.UpFontColor)))
+            Return System.Drawing.Color.FromArgb(CInt(mobjRecordHelper.getFieldByName(Global.Constants.General.ROW_DATA_START, Constant.GridConstants.UpFontColor)))
         End Get
     End Property
 
     Public ReadOnly Property CellDownFillFGColor() As System.Drawing.Color
         Get
-            Return System.Drawing.Color.FromArgb(CInt(mobjRecordHelper.getFieldByName(Constants.General.ROW_DATA_START, Constant.GridConstants.DownFillFGColor)))
+            Return System.Drawing.Color.FromArgb(CInt(mobjRecordHelper.getFieldByName(Global.Constants.General.ROW_DATA_START, Constant.GridConstants.DownFillFGColor)))
         End Get
     End Property
 
     Public ReadOnly Property CellDownBorderFGColor() As System.Drawing.Color
         Get
-            Return System.Drawing.Color.FromArgb(CInt(mobjRecordHelper.getFieldByName(Constants.General.ROW_DATA_START, Constant.GridConstants.DownBorderFGColor)))
+            Return System.Drawing.Color.FromArgb(CInt(mobjRecordHelper.getFieldByName(Global.Constants.General.ROW_DATA_START, Constant.GridConstants.DownBorderFGColor)))
         End Get
     End Property
 
     Public ReadOnly Property CellDownFillBGColor() As System.Drawing.Color
         Get
-            Return System.Drawing.Color.FromArgb(CInt(mobjRecordHelper.getFieldByName(Constants.General.ROW_DATA_START, Constant.GridConstants.DownFillBGColor)))
+            Return System.Drawing.Color.FromArgb(CInt(mobjRecordHelper.getFieldByName(Global.Constants.General.ROW_DATA_START, Constant.GridConstants.DownFillBGColor)))
         End Get
     End Property
 
     Public ReadOnly Property CellDownBorderBGColor() As System.Drawing.Color
         Get
-            Return System.Drawing.Color.FromArgb(CInt(mobjRecordHelper.getFieldByName(Constants.General.ROW_DATA_START, Constant.GridConstants.DownBorderBGColor)))
+            Return System.Drawing.Color.FromArgb(CInt(mobjRecordHelper.getFieldByName(Global.Constants.General.ROW_DATA_START, Constant.GridConstants.DownBorderBGColor)))
         End Get
     End Property
 
     Public ReadOnly Property CellDownFontColor() As System.Drawing.Color
         Get
-            Return System.Drawing.Color.FromArgb(CInt(mobjRecordHelper.getFieldByName(Constants.General.ROW_DATA_START, Constant.GridConstants.DownFontColor)))
+            Return System.Drawing.Color.FromArgb(CInt(mobjRecordHelper.getFieldByName(Global.Constants.General.ROW_DATA_START, Constant.GridConstants.DownFontColor)))
         End Get
     End Property
 
     Public ReadOnly Property CellNochangeFillBGColor() As System.Drawing.Color
         Get
-            Return System.Drawing.Color.FromArgb(CInt(mobjRecordHelper.getFieldByName(Constants.General.ROW_DATA_START, Constant.GridConstants.NochangeFillBGColor)))
+            Return System.Drawing.Color.FromArgb(CInt(mobjRecordHelper.getFieldByName(Global.Constants.General.ROW_DATA_START, Constant.GridConstants.NochangeFillBGColor)))
         End Get
     End Property
 
     Public ReadOnly Property CellNochangeBorderBGColor() As System.Drawing.Color
         Get
-            Return System.Drawing.Color.FromArgb(CInt(mobjRecordHelper.getFieldByName(Constants.General.ROW_DATA_START, Constant.GridConstants.NochangeBorderBGColor)))
+            Return System.Drawing.Color.FromArgb(CInt(mobjRecordHelper.getFieldByName(Global.Constants.General.ROW_DATA_START, Constant.GridConstants.NochangeBorderBGColor)))
         End Get
     End Property
 
     Public ReadOnly Property CellNochangeFillFGColor() As System.Drawing.Color
         Get
-            Return System.Drawing.Color.FromArgb(CInt(mobjRecordHelper.getFieldByName(Constants.General.ROW_DATA_START, Constant.GridConstants.NochangeFillFGColor)))
+            Return System.Drawing.Color.FromArgb(CInt(mobjRecordHelper.getFieldByName(Global.Constants.General.ROW_DATA_START, Constant.GridConstants.NochangeFillFGColor)))
         End Get
     End Property
 
     Public ReadOnly Property CellNochangeBorderFGColor() As System.Drawing.Color
         Get
-            Return System.Drawing.Color.FromArgb(CInt(mobjRecordHelper.getFieldByName(Constants.General.ROW_DATA_START, Constant.GridConstants.NochangeBorderFGColor)))
+            Return System.Drawing.Color.FromArgb(CInt(mobjRecordHelper.getFieldByName(Global.Constants.General.ROW_DATA_START, Constant.GridConstants.NochangeBorderFGColor)))
         End Get
     End Property
 
     Public ReadOnly Property CellNoChangeFontColor() As System.Drawing.Color
         Get
-            Return System.Drawing.Color.FromArgb(CInt(mobjRecordHelper.getFieldByName(Constants.General.ROW_DATA_START, Constant.GridConstants.NoChangeFontColor)))
+            Return System.Drawing.Color.FromArgb(CInt(mobjRecordHelper.getFieldByName(Global.Constants.General.ROW_DATA_START, Constant.GridConstants.NoChangeFontColor)))
         End Get
     End Property
 
     Public ReadOnly Property RowSelectBGColor() As System.Drawing.Color
         Get
-            Return System.Drawing.Color.FromArgb(CInt(mobjRecordHelper.getFieldByName(Constants.General.ROW_DATA_START, Constant.GridConstants.RowSelectBGColor)))
+            Return System.Drawing.Color.FromArgb(CInt(mobjRecordHelper.getFieldByName(Global.Constants.General.ROW_DATA_START, Constant.GridConstants.RowSelectBGColor)))
         End Get
     End Property
 
     Public ReadOnly Property CellSelectColor() As System.Drawing.Color
         Get
-            Return System.Drawing.Color.FromArgb(CInt(mobjRecordHelper.getFieldByName(Constants.General.ROW_DATA_START, Constant.GridConstants.CellSelectBGColor)))
+            Return System.Drawing.Color.FromArgb(CInt(mobjRecordHelper.getFieldByName(Global.Constants.General.ROW_DATA_START, Constant.GridConstants.CellSelectBGColor)))
         End Get
     End Property
 
     Public ReadOnly Property GridLinesColor() As System.Drawing.Color
         Get
-            Return System.Drawing.Color.FromArgb(CInt(mobjRecordHelper.getFieldByName(Constants.General.ROW_DATA_START, Constant.GridConstants.GridLinesColor)))
+            Return System.Drawing.Color.FromArgb(CInt(mobjRecordHelper.getFieldByName(Global.Constants.General.ROW_DATA_START, Constant.GridConstants.GridLinesColor)))
         End Get
     End Property
 

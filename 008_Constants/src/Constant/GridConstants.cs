@@ -75,6 +75,8 @@ namespace Constant
             CELL_STATE_DOWN,
             CELL_STATE_NOCHANGE,
             CELL_STATE_NOCHANGE_DUETO_EMPTY_LTP,
+            // the multi-leg market watch's cell states (027 MWData, MWRef)
+            Same, Null, HIGH, LOW, UNCHANGED, UNKNOWN,
         }
 
         /// <summary>
@@ -133,6 +135,8 @@ namespace Constant
             DATA_TYPE_PURE_TIME = 9,
             DATA_TYPE_EXPIRY_DATE = 10,
             DATA_TYPE_BOOLEAN = 11,
+            // the multi-leg market watch's cell types (027 MWData, MWRef, MarketWatchHelper)
+            Text, Price, ImpliedVol, STRING, NUM, DATE, DataType_Readonly, DataType_FormulaColumn, DataType_IsTradable, DataType_BookType,
         }
 
         /// <summary>

@@ -897,7 +897,6 @@ namespace Constants
         public const String E_ACCESSCODE = "E_ACCESSCODE";
         public const String E_USCONFPSWD = "E_USCONFPSWD";
         public const String E_USNEWPSWD = "E_USNEWPSWD";
-        public const String Equal = "Equal";
         public const String FASTRADE = "FASTRADE";
         public const String FASTTRADE_KEY_IDENTIFIER = "FASTTRADE_KEY_IDENTIFIER";
         public const String FILTER_ANY_VALUE = "0";

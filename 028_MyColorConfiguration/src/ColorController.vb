@@ -147,10 +147,10 @@ Public Class ColorController
     Private Sub Load()
         If Not mIsZALRORO Then
             mobjColorInfoColl = ColorInfo.GetColorInfo(mcnLogin)
-            mobjFormCollection = FormMaster.GetFormMasters(mcnLogin)
+            mobjFormCollection = FormMaster.GetForms(mcnLogin)
         Else
             mobjColorInfoColl = ColorInfo.GetColorInfo(mObjLocalDB)
-            mobjFormCollection = FormMaster.GetFormMasters(mObjLocalDB)
+            mobjFormCollection = FormMaster.GetForms(mObjLocalDB)
         End If
     End Sub
     ''' <summary>

@@ -3,7 +3,7 @@ Imports CommonDialog
 
 Public Class FormMaster
 
-	Private Shared SELECT_FORMMASTER_ID As String = Constants.FORMMASTER.SELECT & "," & Constants.FORMMASTER.ID
+	Private Shared SELECT_FORMMASTER_ID As String = Constants.FORMMASTER.ID
 	Private Shared SELECT_FORMMASTER_NAME As String = Constants.FORMMASTER.NAME
 	Private Shared SELECT_FORMMASTER_DESCRIPTION As String = Constants.FORMMASTER.DESCRIPTION
 
@@ -73,7 +73,29 @@ Public Class FormMaster
 
 	End Function
 
-	Private Shared Sub PopulateObject(ByRef pobjReader As SQLiteDataReader, ByRef pobjObject As FormMaster)
+	''' <summary>The same screens read from the SQL Server LocalDB copy of the database.</summary>
+	Public Shared Function GetForms(ByRef pobjConnection As SqlClient.SqlConnection) As FormMasterCollection
+		If pobjConnection Is Nothing Then Return Nothing
+		Try
+			Using objSQLCommand As SqlClient.SqlCommand = pobjConnection.CreateCommand
+				objSQLCommand.CommandText = Constants.FORMMASTER.SELECT
+				Using objReader As SqlClient.SqlDataReader = objSQLCommand.ExecuteReader
+					Dim objCollection As New FormMasterCollection()
+					While objReader.Read()
+						Dim objObject As New FormMaster()
+						PopulateObject(objReader, objObject)
+						objCollection.Add(objObject.Name, objObject)
+					End While
+					Return objCollection
+				End Using
+			End Using
+		Catch ex As Exception
+			MyMessage.Show(ex.Message.ToString(), GUI.Constants.MY_TITLE, ex.StackTrace.ToString(), CustomDialogIcons.Error)
+		End Try
+		Return Nothing
+	End Function
+
+	Private Shared Sub PopulateObject(ByVal pobjReader As IDataRecord, ByRef pobjObject As FormMaster)
 
 
 		If pobjObject Is Nothing Then

@@ -1,0 +1,57 @@
+Imports System.Drawing
+Imports System.IO
+Imports System.Windows.Forms
+Imports Finisar.SQLite
+Imports MyColorConfiguration
+Imports Utilities
+Imports Xunit
+
+Public Class ColorControllerTests
+
+    ' A colour setting of a screen saved through the controller, read back from the user's
+    ' screen-fields database by a new controller, then changed and read back again.
+    <Fact>
+    Public Sub ColourIsSavedAndReadBackFromTheDatabase()
+        Const llngUser As Long = 987656
+        Dim lstrTemplate As String = Constants.General.DATABASE_USER_SCREEN_FIELDS
+        Dim lobjTemplate As SQLiteConnection = Nothing
+        Try
+            Assert.True(LocalDbUtility.OpenDatabase(lobjTemplate, lstrTemplate, True))
+            Using lobjCommand As SQLiteCommand = lobjTemplate.CreateCommand()
+                lobjCommand.CommandText = "CREATE TABLE FormMaster (FormId INTEGER, FormName TEXT, Description TEXT); " & _
+                    "CREATE TABLE ColorSettings (ID INTEGER, FormId TEXT, Description TEXT, ColumnIdentifier TEXT, CompareValue TEXT, " & _
+                    "ComparisonCondition TEXT, BackColor TEXT, ForeColor TEXT, Font TEXT, ControlName TEXT, Priority INTEGER, " & _
+                    "ColumnId TEXT, ShowInfo TEXT, IsListView TEXT); " & _
+                    "INSERT INTO FormMaster VALUES (5, 'frmOrders', 'Order book')"
+                lobjCommand.ExecuteNonQuery()
+            End Using
+            lobjTemplate.Close()
+
+            Dim lobjController As New ColorController(llngUser)
+            Dim lobjInfo As New ColorInfo With {.FormId = 5, .Description = "Buy orders", .ColumnIdentifier = "Side",
+                .CompareValue = "BUY", .ComparisonCondition = Constants.General.EQUAL, .BackColor = Color.Red,
+                .ForeColor = Color.White, .Font = New Font(SystemFonts.DefaultFont.FontFamily, 9, FontStyle.Bold, GraphicsUnit.Pixel),
+                .ControlName = "lvwOrders", .Priority = 1, .IsListView = True}
+            Assert.True(lobjController.AddInfo(lobjInfo, Nothing))
+
+            Dim lobjSaved As ColorInfoCollection = New ColorController(llngUser).GetInfo("frmOrders")
+            Assert.Equal(1, lobjSaved.Count)
+            Dim lobjRead As ColorInfo = CType(lobjSaved(0), ColorInfo)
+            Assert.Equal(Color.Red.ToArgb(), lobjRead.BackColor.ToArgb())
+            Assert.Equal(Color.White.ToArgb(), lobjRead.ForeColor.ToArgb())
+            Assert.Equal("BUY ORDERS", lobjRead.Description)
+            Assert.True(lobjRead.IsListView)
+            Assert.Equal(FontStyle.Bold, lobjRead.Font.Style)
+
+            lobjRead.BackColor = Color.Blue
+            Assert.True(lobjController.EditInfo(lobjRead))
+            Assert.Equal(Color.Blue.ToArgb(), CType(New ColorController(llngUser).GetInfo("frmOrders")(0), ColorInfo).BackColor.ToArgb())
+            Assert.Null(New ColorController(llngUser).GetInfo("frmTrades"))
+        Finally
+            If lobjTemplate IsNot Nothing Then lobjTemplate.Close()
+            File.Delete(Path.Combine(Application.StartupPath, lstrTemplate & ".db"))
+            Directory.Delete(Path.Combine(Application.StartupPath, llngUser.ToString()), True)
+        End Try
+    End Sub
+
+End Class

@@ -10,8 +10,6 @@ Imports ContractSelector
 Partial Public Class frmSearchContracts
     Inherits GUI.cmpForm
 
-    Public Event SelectionDone As SelectionDoneEventHandler
-    Private Declare Function SendMessage Lib "user32.dll" Alias "SendMessageW" (ByVal hwnd As IntPtr, ByVal uMsg As UInteger, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
     Private mScripts As Utilities.ScriptCollection
     Private mCallBack As Object
     Private oSqlConn As System.Data.SqlClient.SqlConnection
@@ -272,7 +270,7 @@ Partial Public Class frmSearchContracts
                 objEventArgs = New SearchEventArgs(mScripts, mCallBack, m_script_set_id)
                 ' Both events are raised before mScripts is cleared, so subscribers must read the
                 ' selection while handling them.
-                RaiseEvent SelectionDone(Me, objEventArgs)
+                RaiseEvent SelectionFinished(Me, objEventArgs)
                 RaiseEvent SelectionFinishedOnInterface(Me, objEventArgs)
                 mScripts.Clear()
                 ' With gblnAlreadyAddedAdvSearch set, the form stays open for further picks.
@@ -300,7 +298,7 @@ Partial Public Class frmSearchContracts
         ' Passes Nothing as the contract list. The form closes regardless of
         ' gblnAlreadyAddedAdvSearch.
         objInterfaceEventArgs = New SearchEventArgs(Nothing, mCallBack, m_script_set_id)
-        RaiseEvent SelectionDone(Me, objInterfaceEventArgs)
+        RaiseEvent SelectionFinished(Me, objInterfaceEventArgs)
         RaiseEvent SelectionFinishedOnInterface(Me, objInterfaceEventArgs)
         txtSearch.Text = Constants.General.ALL_OPTION
         Me.Close()

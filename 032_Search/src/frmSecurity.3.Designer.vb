@@ -46,7 +46,4 @@ Partial Class frmSecurity
     Friend WithEvents txtNSCInstrumentType As GUI.cmpTextbox
     Friend WithEvents pnlAllControls As GUI.cmpPanel
 
-    <System.Runtime.InteropServices.DllImport("user32.dll", EntryPoint:="SendMessageW")>
-    Private Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal msg As UInteger, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
-    End Function
 End Class

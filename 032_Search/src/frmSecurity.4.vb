@@ -16,14 +16,6 @@ Partial Public Class frmSecurity
     Private pobjScripModel As UtilitiesHelper.UtilityScript
     Private pobjEmsModel As UtilitiesHelper.UtilityEMS
     Private pfrmParent As Object
-    Friend WithEvents btnSaveSecurity As GUI.cmpButton
-    Friend WithEvents btnCancelSecurity As GUI.cmpButton
-    Friend WithEvents txtNSCFIELD2 As GUI.cmpTextbox
-    Friend WithEvents chkNSCFaceValue As GUI.cmpCheckbox
-    Friend WithEvents chkNSCEGM As GUI.cmpCheckbox
-    Friend WithEvents chkNSCAGM As GUI.cmpCheckbox
-    Friend WithEvents chkNSCInterest As GUI.cmpCheckbox
-    Friend WithEvents chkNSCBonus As GUI.cmpCheckbox
 
     Private mblnIsMinized As Boolean
     ''' <summary>
@@ -38,8 +30,6 @@ Partial Public Class frmSecurity
 
 #Region "WIN32 CODE"
     '**************************Start*****************************
-    <System.Runtime.InteropServices.DllImport("user32.dll", EntryPoint:="SendMessageW")> Private Shared Function SendMessage(ByVal p0 As System.IntPtr, ByVal p1 As UInt32, ByVal p2 As Int32, ByVal p3 As Int32) As Integer
-    End Function
     '****************************End*****************************
 #End Region
 

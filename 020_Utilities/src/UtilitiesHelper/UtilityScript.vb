@@ -27,7 +27,7 @@ Namespace UtilitiesHelper
             {"7|4", "ZALVITROCurrencyContract"}, {"1|6", "SLBContract"}, {"1|8", "DEBTContract"},
             {"1|9", "DEBTT0Contract"}, {"1|10", "ITPContract"}}
 
-        Protected Sub New()
+        Private Sub New()
             InitializeCollections()
         End Sub
 

@@ -1,0 +1,55 @@
+#!/usr/bin/env python3
+"""Runs every built test assembly (tests/*.Tests/bin/Debug/net48/*.Tests.dll) under Mono with the xunit
+console runner's JSON reporter and counts the results from its event lines. Mono can hang while it
+unloads a test AppDomain that started timer threads, after all tests have reported: once every test
+collection has finished and the runner stays quiet, it is stopped. A test that starts and never
+reports (a crash) counts as failed. Prints "N passed, N failed"; exits 1 on any failure."""
+import glob, json, os, subprocess, sys, time
+
+RUNNER = glob.glob(os.path.expanduser('~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe'))[0]
+only = sys.argv[1:]
+passed = failed = 0
+for dll in sorted(glob.glob('tests/*.Tests/bin/Debug/net48/*.Tests.dll')):
+    name = os.path.basename(dll)[:-4]
+    if only and not any(o in dll for o in only):
+        continue
+    print('== ' + name, flush=True)
+    out = open('/tmp/xunit-%s-%d.json' % (name, os.getpid()), 'w+')
+    p = subprocess.Popen(['mono', RUNNER, dll, '-noshadow', '-nologo', '-parallel', 'none', '-json'],
+                         stdout=out, stderr=subprocess.STDOUT)
+    start = last = time.time(); size = 0
+    while p.poll() is None:
+        time.sleep(1)
+        now = time.time()
+        if os.path.getsize(out.name) != size:
+            size, last = os.path.getsize(out.name), now
+        text = open(out.name, errors='replace').read()
+        done = text.count('"testCollectionStarting"') and \
+            text.count('"testCollectionStarting"') == text.count('"testCollectionFinished"')
+        if (done and now - last > 15) or now - start > 900:
+            p.kill()
+    p.wait()
+    ev = {'testStarting': 0, 'testPassed': 0, 'testFailed': 0, 'testSkipped': 0}
+    for line in open(out.name, errors='replace'):
+        line = line.strip().lstrip('\ufeff')
+        try:
+            m = json.loads(line)
+        except ValueError:
+            if line:
+                print('  ' + line[:300])
+            continue
+        kind = m.get('message')
+        if kind in ev:
+            ev[kind] += 1
+        if kind == 'testStarting':
+            current = m.get('testName')
+        if kind == 'testFailed':
+            print('  [FAIL] %s\n    %s' % (current, ' '.join(m.get('messages') or [])[:2000]))
+            for st in m.get('stackTraces') or []:
+                print('    ' + (st or '')[:2000].replace('\n', '\n    '))
+    lost = ev['testStarting'] - ev['testPassed'] - ev['testFailed'] - ev['testSkipped']
+    f = ev['testFailed'] + lost + (1 if ev['testStarting'] == 0 else 0)
+    print('   %s: %d passed, %d failed%s' % (name, ev['testPassed'], f, ' (%d never reported)' % lost if lost else ''), flush=True)
+    passed += ev['testPassed']; failed += f
+print('%d passed, %d failed' % (passed, failed))
+sys.exit(1 if failed else 0)

@@ -3,7 +3,6 @@ using CommonFrontEnd.Common;
 using CommonFrontEnd.Model;
 using CommonFrontEnd.Model.ETIMessageStructure;
 using CommonFrontEnd.SharedMemories;
-using CommonFrontEnd.ViewModel.Message;
 
 namespace CommonFrontEnd.Processor
 {
@@ -54,7 +53,7 @@ namespace CommonFrontEnd.Processor
 
                 }
                 // This comparison has no effect on state.
-                if (NewConfigMasterMemory.GETInstance.TraderId == NewConfigMasterMemory.GETInstance.RequestTraderId)
+                if (SIngletonClass.GETInstance.TraderId == SIngletonClass.GETInstance.RequestTraderId)
                 {
                 }
             }

@@ -1,5 +1,6 @@
+using CommonFrontEnd.View.Touchline;
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Common.Enumerations;
+using static CommonFrontEnd.Common.Enumerations;
 using CommonFrontEnd.Global;
 using CommonFrontEnd.Model.Profiling;
 using CommonFrontEnd.SharedMemories;
@@ -9,7 +10,6 @@ using CommonFrontEnd.View.Login;
 using CommonFrontEnd.View.Order;
 using CommonFrontEnd.View.Session;
 using CommonFrontEnd.View.Settings;
-using CommonFrontEnd.View.Touchline;
 using CommonFrontEnd.ViewModel.Institution;
 using CommonFrontEnd.ViewModel.Order;
 using CommonFrontEnd.ViewModel.Profiling;
@@ -30,14 +30,6 @@ namespace CommonFrontEnd.ViewModel
     public sealed partial class MainWindowVM : BaseViewModel, INotifyPropertyChanged
 
     {
-        /// <summary>
-        /// Native declaration of RtlGetVersion from ntdll. The struct is passed by reference, so
-        /// the call fills it in place. SetLastError lets the caller read the Win32 error after a
-        /// failed call.
-        /// </summary>
-        [DllImport("ntdll.dll", SetLastError = true)]
-        [SecurityCritical]
-        internal static extern bool RtlGetVersion(ref et p0);
         // To Invoke setting functionality from Key Binding
         private void KeyBindingMenuIPSettingsInvoke(HotKey a)
         {

@@ -2,12 +2,11 @@ using System;
 using System.Text.RegularExpressions;
 using System.Windows;
 using CommonFrontEnd.Common;
-using CommonFrontEnd.Common.Enumerations;
+using static CommonFrontEnd.Common.Enumerations;
 using CommonFrontEnd.View.Settings;
 using System.Collections.ObjectModel;
 using System.IO;
 using System.Linq;
-using static CommonFrontEnd.Common.Enumerations.Enums;
 
 namespace CommonFrontEnd.ViewModel.Settings
 {

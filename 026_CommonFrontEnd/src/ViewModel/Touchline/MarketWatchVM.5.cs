@@ -1,9 +1,7 @@
 using System;
 using System.Windows;
 using System.ComponentModel;
-using CommonFrontEnd.BroadcastObj;
-using CommonFrontEnd.SocketOperations;
-using CommonFrontEnd.Infrastructure;
+using Infrastructure;
 namespace CommonFrontEnd.ViewModel.Touchline
 {
     public partial class MarketWatchVM : INotifyPropertyChanged

@@ -12,7 +12,7 @@ using System.Threading;
 using System.Windows;
 using System.Windows.Controls;
 using System.Windows.Input;
-using static BroadcastMaster;
+using BroadcastMaster;
 namespace CommonFrontEnd.ViewModel.Auction
 {
     public class AuctionDetVM : BaseViewModel

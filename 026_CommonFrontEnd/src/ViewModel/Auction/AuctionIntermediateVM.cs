@@ -9,7 +9,7 @@ using System.Collections.Generic;
 using System.Collections.ObjectModel;
 using System.Linq;
 using System.Windows;
-using static BroadcastReceiver;
+using BroadcastReceiver;
 using CommonFrontEnd.Processor;
 using CommonFrontEnd.ViewModel.Profiling;
 using CommonFrontEnd.Global;

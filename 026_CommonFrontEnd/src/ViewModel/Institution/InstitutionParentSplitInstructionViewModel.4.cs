@@ -45,18 +45,6 @@ namespace CommonFrontEnd.ViewModel.Institution
         }
 
         /// <summary>
-        /// escapes a value for use inside a quoted sql literal
-        /// </summary>
-        /// <param name="value"></param>
-        /// <returns></returns>
-        private static string EscapeSql(string value)
-        {
-            // Single quotes are doubled so a value cannot close the quoted SQL literal it is
-            // placed in. A null input returns null and is concatenated as an empty string.
-            return value?.Replace("'", "''");
-        }
-
-        /// <summary>
         /// control location for settings profile based
         /// </summary>
         /// <param name="str"></param>

@@ -120,7 +120,7 @@ namespace CommonFrontEnd.ViewModel.Institution
             }
         }
 
-        private void QuickSplit()
+        private void QuickSplit_Click(object obj)
         {
             var window = Application.Current.Windows.OfType<ParentQuickSplit>().FirstOrDefault();
             window = new ParentQuickSplit();

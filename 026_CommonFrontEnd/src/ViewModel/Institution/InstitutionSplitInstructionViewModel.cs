@@ -35,7 +35,6 @@ namespace CommonFrontEnd.ViewModel.Institution
         private RelayCommand _LocationChanged;
         private RelayCommand _txtAccountTextChanged;
         private string _defaultReplyMessage = string.Empty;
-        public static InstitutionSplitInstructionView institutionSplitInstructionView;
         private const string InstructionViewGenericError = "Split Instruction Entry";
         private const string InstructionEditFormWarning = "Split Instruction Modification";
         public static InstitutionSplitInstructionViewModel _getinstance;

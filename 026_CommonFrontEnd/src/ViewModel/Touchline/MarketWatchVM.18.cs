@@ -42,7 +42,6 @@ namespace CommonFrontEnd.ViewModel.Touchline
         public static string TabType = null;
         public static string FileType = string.Empty;
         static List<int> NSEScrpcode = new List<int>();
-        static int counter = 0;
         public static string ColumnProfileName = string.Empty;
         /// <summary>
         /// The event starts unsignalled, and each Set releases one waiting thread.
@@ -56,11 +55,6 @@ namespace CommonFrontEnd.ViewModel.Touchline
         private static string _title = Constants.CommonAppImgConstants.LastTenWatch;
         private static int? _selectedindex = null;
         static bool isnewwatch = false;
-        /// <summary>
-        /// The empty delegate lets the event be raised without a null check when nothing is
-        /// subscribed.
-        /// </summary>
-        public static event EventHandler<PropertyChangedEventArgs> StaticPropertyChanged = delegate { };
         /// <summary>
         /// This captures the context of the thread that triggers static initialization. It is null
         /// if that thread has no synchronization context.

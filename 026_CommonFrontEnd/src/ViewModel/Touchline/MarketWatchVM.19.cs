@@ -78,7 +78,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
                 txtScripCode = string.Empty;
         }
 
-        private void ShowFilter(object a)
+        private void ShowFilterButton(object a)
         {
             // The argument must be a ToggleButton. Any other object or null makes the cast yield
             // null and the next line throws before the panel changes.

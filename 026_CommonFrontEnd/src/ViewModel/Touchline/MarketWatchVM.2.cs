@@ -23,6 +23,8 @@ namespace CommonFrontEnd.ViewModel.Touchline
     {
         private bool _BtnProfileSave = true;
 
+        private PropertyChangedEventHandler 실싡;
+
         public event PropertyChangedEventHandler PropertyChanged
         {
             add { 실싡 += value; }

@@ -343,11 +343,6 @@ namespace CommonFrontEnd.ViewModel.Touchline
         }
         #endregion
 
-        /// <summary>
-        /// This serves instance properties only. Static properties raise StaticPropertyChanged
-        /// instead.
-        /// </summary>
-        public event PropertyChangedEventHandler PropertyChanged;
         #region button filter
         public string FilterVisibility
         {
@@ -878,6 +873,8 @@ namespace CommonFrontEnd.ViewModel.Touchline
         /// WPF binds to static properties by looking for a static event with this name and
         /// signature. Renaming it or changing its type stops static bindings from updating.
         /// </summary>
+        private static EventHandler<PropertyChangedEventArgs> 실싉;
+
         public static event EventHandler<PropertyChangedEventArgs> StaticPropertyChanged
         {
             add { 실싉 += value; }

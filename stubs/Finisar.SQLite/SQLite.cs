@@ -49,6 +49,7 @@ namespace Finisar.SQLite
         public override string ServerVersion { get { return Inner.ServerVersion; } }
         public override ConnectionState State { get { return Inner.State; } }
         public override void ChangeDatabase(string databaseName) { Inner.ChangeDatabase(databaseName); }
+        public static void ClearAllPools() { SqliteConnection.ClearAllPools(); }
         public override void Open() { Inner.Open(); }
         public override void Close() { Current = null; Inner.Close(); }
 
@@ -186,6 +187,29 @@ namespace Finisar.SQLite
             if (disposing) inner.Dispose();
             base.Dispose(disposing);
         }
+    }
+
+    /// <summary>A named value of a command; the caller hands its name and value to the command's own parameters.</summary>
+    public sealed class SQLiteParameter : DbParameter
+    {
+        public SQLiteParameter() { }
+        public SQLiteParameter(string parameterName, object value) { ParameterName = parameterName; Value = value; }
+        public SQLiteParameter(string parameterName, DbType dbType) { ParameterName = parameterName; DbType = dbType; }
+
+        public override DbType DbType { get; set; }
+        public override ParameterDirection Direction { get; set; }
+        public override bool IsNullable { get; set; }
+        public override string ParameterName { get; set; }
+        public override int Size { get; set; }
+        public override string SourceColumn { get; set; }
+        public override bool SourceColumnNullMapping { get; set; }
+        public override object Value { get; set; }
+        public override void ResetDbType() { DbType = DbType.String; }
+    }
+
+    public sealed class SQLiteException : DbException
+    {
+        public SQLiteException(string message) : base(message) { }
     }
 
     public sealed class SQLiteDataAdapter : DbDataAdapter

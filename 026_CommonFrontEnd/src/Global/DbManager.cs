@@ -1,6 +1,6 @@
 using CommonFrontEnd.Common;
 using CommonFrontEnd.Model;
-using System.Data.SQLite;
+using Finisar.SQLite;
 
 namespace CommonFrontEnd.Global
 {

@@ -1,3 +1,4 @@
+using ScripDetails = BroadcastReceiver.ScripDetails;
 using CommonFrontEnd.Model;
 using System.Collections.Concurrent;
 using System.Collections.Generic;

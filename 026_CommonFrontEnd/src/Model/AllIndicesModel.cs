@@ -294,8 +294,8 @@ namespace CommonFrontEnd.Model
     /// </summary>
     public class AllIndicesConstants
     {
-        internal static ConcurrentQueue<SocketConnection.MessageArrivedEventArgs1> AllIndicesMessageQueue =
-           new ConcurrentQueue<SocketConnection.MessageArrivedEventArgs1>();
+        internal static ConcurrentQueue<SocketConnection.MessageArrivedEventArgs> AllIndicesMessageQueue =
+           new ConcurrentQueue<SocketConnection.MessageArrivedEventArgs>();
     }
     /// <summary>
     /// Index message as received: NoOfRec records in listindMain, whose capacity is preset to 24

@@ -1,5 +1,5 @@
 using System.Data;
-using System.Data.SQLite;
+using Finisar.SQLite;
 
 
 namespace CommonFrontEnd.Model

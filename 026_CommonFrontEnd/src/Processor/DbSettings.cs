@@ -1,4 +1,4 @@
-using System.Data.SQLite;
+using Finisar.SQLite;
 
 namespace CommonFrontEnd.Processor
 {

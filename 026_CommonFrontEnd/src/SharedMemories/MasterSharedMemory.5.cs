@@ -8,7 +8,7 @@ using System;
 using System.Collections.Concurrent;
 using System.Collections.Generic;
 using System.Data;
-using System.Data.SQLite;
+using Finisar.SQLite;
 using System.Globalization;
 using System.IO;
 using System.Linq;

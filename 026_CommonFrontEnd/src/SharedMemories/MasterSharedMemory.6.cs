@@ -4,7 +4,7 @@ using System;
 using System.Collections.Concurrent;
 using System.Collections.Generic;
 using System.Data;
-using System.Data.SQLite;
+using Finisar.SQLite;
 using System.IO;
 using System.Linq;
 using System.Windows;

@@ -4,7 +4,7 @@ namespace CommonFrontEnd.SharedMemories
     using System.Collections.Concurrent;
     using System.Collections.Generic;
     using System.Data;
-    using System.Data.SQLite;
+    using Finisar.SQLite;
     using System.Diagnostics;
     using System.IO;
     using System.Linq;

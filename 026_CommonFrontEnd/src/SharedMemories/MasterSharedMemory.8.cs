@@ -31,7 +31,7 @@ namespace CommonFrontEnd.SharedMemories
                 oDataAccessLayer.OpenConnection(WorkingMode.Source);
 
                 string strSql = @"SELECT ExpiryDate,TickSize,SerialNumber,LotSize,IsIn,StockRefPrice,QuantityMultiplier,UpperPriceLimit,LowerPriceLimit,InterestRate,NationalInstrumentCode,ZalvitroFreeze,ScripId,ScripName,SettlementType FROM tblEGR";
-                System.Data.SQLite.SQLiteDataReader sdRead = oDataAccessLayer.ExecuteDataReader(WorkingMode.Source, strSql, CommandType.Text);
+                Finisar.SQLite.SQLiteDataReader sdRead = oDataAccessLayer.ExecuteDataReader(WorkingMode.Source, strSql, CommandType.Text);
                 while (sdRead.Read())
                 {
                     ScripMasterBase objScripMasterBase = new ScripMasterBase();

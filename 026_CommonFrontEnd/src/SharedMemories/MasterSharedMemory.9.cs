@@ -2,7 +2,7 @@ using System;
 using System.IO;
 using System.Data;
 using System.Linq;
-using System.Data.SQLite;
+using Finisar.SQLite;
 using System.Windows;
 using System.Diagnostics;
 using System.Collections.Generic;

@@ -15,7 +15,7 @@ using System;
 using System.Collections.Concurrent;
 using System.Collections.Generic;
 using System.Data;
-using System.Data.SQLite;
+using Finisar.SQLite;
 using System.Linq;
 using System.Text;
 using System.Windows;

@@ -3,7 +3,7 @@ using CommonFrontEnd.Common;
 using static CommonFrontEnd.Common.Enumerations;
 using System.Collections.Generic;
 using System;
-using System.Data.SQLite;
+using Finisar.SQLite;
 using System.Windows;
 using CommonFrontEnd.Model;
 using System.Linq;

@@ -13,7 +13,7 @@ using CommonFrontEnd.Model;
 using CommonFrontEnd.ViewModel.UserControlVM;
 using RecordSplitter;
 using Utilities;
-using static Utilities.UtilitiesHelper;
+using Utilities.UtilitiesHelper;
 
 namespace CommonFrontEnd.ViewModel
 {

@@ -23,7 +23,7 @@ namespace CommonFrontEnd.ViewModel
     {
         private static FastOrderEntryViewModel _fastOrderEntryViewModel;
         private static Segment _scripSegment;
-        public static Action<CommonFrontEnd.Model.ScripDetails> CPCodeChanged;
+        public static Action<BroadcastReceiver.ScripDetails> CPCodeChanged;
         public static FastOrderEntryWindow FastOrderEntryWindow = null;
         public static bool _isNormalToFastWindow = false;
 
@@ -381,7 +381,7 @@ namespace CommonFrontEnd.ViewModel
 
                     // CPCodeChanged is rebound on every new selection, so callers that raise it
                     // always reach the current ticker handler.
-                    CPCodeChanged = new Action<CommonFrontEnd.Model.ScripDetails>(cOEData.GetInstance.CPriceTicker);
+                    CPCodeChanged = new Action<BroadcastReceiver.ScripDetails>(cOEData.GetInstance.CPriceTicker);
 
                     PopulateScripRates();
                     // The reply is cleared again at the end because the populate calls above may
@@ -1409,7 +1409,7 @@ namespace CommonFrontEnd.ViewModel
                                                        where e.Key == FOESelectedScripCode
                                                        select e.Value).FirstOrDefault() ?? new BroadcastReceiver.ScripDetails();
 
-            CommonFrontEnd.Model.ScripDetails _scripDetailsConsumerModel = new CommonFrontEnd.Model.ScripDetails();
+            BroadcastReceiver.ScripDetails _scripDetailsConsumerModel = new BroadcastReceiver.ScripDetails();
             _scripDetailsConsumerModel = MainWindowVM.UpdateScripDataFromMemory(scripDet);
 
             if (_scripDetailsConsumerModel != null)

@@ -1,3 +1,4 @@
+using BowLogonRequest = BroadcastReceiver.BowLogonRequest;
 using System;
 using System.Collections.Generic;
 using System.IO;

@@ -1,3 +1,4 @@
+using IdicesDetailsMain = CommonFrontEnd.Model.IdicesDetailsMain;
 using System;
 using System.Collections.ObjectModel;
 using System.ComponentModel;

@@ -1,3 +1,4 @@
+using ScripDetails = BroadcastReceiver.ScripDetails;
 using CommonFrontEnd.View.Touchline;
 using BroadcastHelper;
 using CommonFrontEnd.Common;

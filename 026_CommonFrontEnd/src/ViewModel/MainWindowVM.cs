@@ -1,4 +1,5 @@
 #region Using Directives
+using IdicesDetailsMain = CommonFrontEnd.Model.IdicesDetailsMain;
 using BroadcastHelper;
 using BroadcastReceiver;
 using CommonFrontEnd.Common;

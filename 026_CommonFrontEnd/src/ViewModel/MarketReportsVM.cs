@@ -1,7 +1,7 @@
 using CommonFrontEnd.Common;
 using CommonFrontEnd.Model;
 using CommonFrontEnd.SharedMemories;
-using System.Data.SQLite;
+using Finisar.SQLite;
 using System.Diagnostics;
 namespace CommonFrontEnd.ViewModel
 {

@@ -2415,7 +2415,7 @@ namespace CommonFrontEnd.ViewModel
         /// Broadcast handler. The underlying's token updates the spot, and the call or put token
         /// updates that LTP. A single message can match more than one of these.
         /// </summary>
-        public void objBroadCastProcessor_OnBroadCastRecievedNew(CommonFrontEnd.Model.ScripDetails s)
+        public void objBroadCastProcessor_OnBroadCastRecievedNew(BroadcastReceiver.ScripDetails s)
         {
             if (AssetTokenNumber == s.ScriptCode_ZalvitroToken_NseToken)
             {
@@ -2435,7 +2435,7 @@ namespace CommonFrontEnd.ViewModel
         /// previous close. Currency starts from the close rate rather than the last trade and is
         /// formatted to 4 decimals, against 2 for the others.
         /// </summary>
-        public void UpdateOC(CommonFrontEnd.Model.ScripDetails s)
+        public void UpdateOC(BroadcastReceiver.ScripDetails s)
         {
             if (ScripSelectedSegment == LocalResources.Common_NSECM || ScripSelectedSegment == LocalResources.Common_Sem_DerivativeSegment)
             {
@@ -2493,7 +2493,7 @@ namespace CommonFrontEnd.ViewModel
         /// Updates the call or put LTP with the same fallback order as the spot. The price band is
         /// taken from the underlying's token. The grid is rebuilt after every update.
         /// </summary>
-        public void UpdateLTP(CommonFrontEnd.Model.ScripDetails s)
+        public void UpdateLTP(BroadcastReceiver.ScripDetails s)
         {
 
             string display = string.Empty;

@@ -41,8 +41,8 @@ namespace CommonFrontEnd.ViewModel
         #region "変数"
         public int mintScreenId = 0;
         public ObservableCollection<string> _PrdList;
-        public static UtilitiesHelper.UtilityScript mobjUtilityScip = UtilitiesHelper.UtilityScript.GetInstance;
-        public UtilitiesHelper.UtilityLoginDetails ULD = UtilitiesHelper.UtilityLoginDetails.GETInstance;
+        public static Utilities.UtilitiesHelper.UtilityScript mobjUtilityScip = Utilities.UtilitiesHelper.UtilityScript.GetInstance;
+        public Utilities.UtilitiesHelper.UtilityLoginDetails ULD = Utilities.UtilitiesHelper.UtilityLoginDetails.GETInstance;
         public DataTable HoldingLst;
         DataView _HDataView;
         private System.Windows.Media.Color _ThemeBrushColor;

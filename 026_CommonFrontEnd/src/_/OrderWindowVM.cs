@@ -1,3 +1,4 @@
+using ScripDetails = BroadcastReceiver.ScripDetails;
 using CommonDialog;
 using CommonFrontEnd.Common;
 using static CommonFrontEnd.Common.Enumerations.Order;

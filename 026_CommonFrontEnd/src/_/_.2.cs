@@ -266,7 +266,7 @@ namespace 슥
         /// A static callback that takes ScripDetails. It is shared by all instances, and it is null
         /// until something assigns it.
         /// </summary>
-        public static Action<CommonFrontEnd.Model.ScripDetails> 쌓싨;
+        public static Action<BroadcastReceiver.ScripDetails> 쌓싨;
 
         private int 쌓싻;
         private int 쌓쌡;

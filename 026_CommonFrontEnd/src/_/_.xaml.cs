@@ -335,7 +335,7 @@ namespace 슥
                 if (chkSplitOrder)
                 {
                     BroadcastReceiver.ScripDetails objScripDetails = (BroadcastMasterMemory.objScripDetailsConDict.Where(p => p.Value.scripCode == doscode).Select(q => q.Value)).FirstOrDefault() ?? new BroadcastReceiver.ScripDetails();
-                    CommonFrontEnd.Model.ScripDetails obj = CommonFrontEnd.ViewModel.MainWindowVM.UpdateScripDataFromMemory(objScripDetails);
+                    BroadcastReceiver.ScripDetails obj = CommonFrontEnd.ViewModel.MainWindowVM.UpdateScripDataFromMemory(objScripDetails);
                     double primBuy = 0;
                     double primSell = 0;
                     // listBestFive[0] is the best level. Rates are stored scaled by 100: a stored

@@ -8,7 +8,7 @@ using System.Collections.Generic;
 using System.Runtime.CompilerServices;
 
 
-using System.Data.SQLite;
+using Finisar.SQLite;
 
 
 using wn = b.wn;

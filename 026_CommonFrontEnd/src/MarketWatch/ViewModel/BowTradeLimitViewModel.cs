@@ -1,3 +1,4 @@
+using BowListMarginPositionReply = BroadcastReceiver.BowListMarginPositionReply;
 using System;
 using System.Linq;
 using System.Windows;

@@ -1,5 +1,6 @@
 namespace CommonFrontEnd.Processor.Order
 {
+    using BOWOrderRequest = BroadcastReceiver.BOWOrderRequest;
     using System;
     using System.Linq;
     using System.Windows;

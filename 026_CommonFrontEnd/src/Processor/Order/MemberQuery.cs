@@ -11,7 +11,7 @@ using System;
 using System.Collections.Generic;
 using System.Linq;
 using System.Windows;
-using static BroadcastReceiver.BroadcastMaster;
+using BroadcastMaster;
 
 namespace CommonFrontEnd.Processor.Order
 {
@@ -49,7 +49,7 @@ namespace CommonFrontEnd.Processor.Order
                 // Any field equal to it is skipped, so the cache keeps that property's default
                 // instead of storing the marker as a price.
                 long CorrectNumericValue = -2147483648;
-                CommonFrontEnd.Model.ScripDetails objScripDetails = new CommonFrontEnd.Model.ScripDetails();
+                BroadcastReceiver.ScripDetails objScripDetails = new BroadcastReceiver.ScripDetails();
                 
                 EODDLOTDETBCAST entODDLOTDETBCAST = oBaseMemberQuery as EODDLOTDETBCAST;
                 // Only the first detail entry is read. An empty list throws here, and the outer
@@ -215,7 +215,7 @@ namespace CommonFrontEnd.Processor.Order
             {
                 // int.MinValue marks an absent field, the same as in the odd-lot handler.
                 long CorrectNumericValue = -2147483648;
-                CommonFrontEnd.Model.ScripDetails objScripDetails = new CommonFrontEnd.Model.ScripDetails();
+                BroadcastReceiver.ScripDetails objScripDetails = new BroadcastReceiver.ScripDetails();
                 EPCASQUERYMKTINFOREPLY entNcasQuerMktInfoRply = oBaseMemberQuery as EPCASQUERYMKTINFOREPLY;
                 objScripDetails.ScriptCode_ZalvitroToken_NseToken = entNcasQuerMktInfoRply.ScripCode_l;
                 // A non-zero reply code skips the cache update and the screen refreshes. The
@@ -868,7 +868,7 @@ namespace CommonFrontEnd.Processor.Order
         /// short values; otherwise parsing throws, the catch logs the error, and the cache is left
         /// unchanged.
         /// </summary>
-        public void AddingToMasterBroadcastMemory(CommonFrontEnd.Model.ScripDetails objScripDetails)
+        public void AddingToMasterBroadcastMemory(BroadcastReceiver.ScripDetails objScripDetails)
         {
             try
             {

@@ -1,4 +1,4 @@
-using CommonFrontEnd.Model.BOWMessageStructure;
+using BroadcastReceiver;
 using CommonFrontEnd.Model.ETIMessageStructure;
 using CommonFrontEnd.Model.Order;
 

@@ -37,7 +37,7 @@ namespace CommonFrontEnd.ViewModel.Auction
         long ScripCode = 0;
         private static CommonFrontEnd.View.Auction.AuctionOfferEntry _objAuctionOfferEntry;
         private static AuctionOfferEntryVM _objAuctionOfferEntryVM = null;
-        public static Action<CommonFrontEnd.Model.ScripDetails> AuctionOfferEntryTouchLine;
+        public static Action<BroadcastReceiver.ScripDetails> AuctionOfferEntryTouchLine;
         private string _ErrorMsg = string.Empty;
         private bool _isFiveLacSelected = UtilityAuctionDetails.GetInstance.Default5LChecked_AuctionOfferWindow;
         private string ErrorMsg1 = string.Empty;
@@ -1046,7 +1046,7 @@ namespace CommonFrontEnd.ViewModel.Auction
 
         }
 
-        private void TouchlineValuesCalculations(CommonFrontEnd.Model.ScripDetails objScripDetails)
+        private void TouchlineValuesCalculations(BroadcastReceiver.ScripDetails objScripDetails)
         {
             int decimalPoint = 2;
             foreach (AuctionOrderModel item in IntermediateforMarketWatchVM.GetInstance.AucTouchLineIntermediateData)
@@ -1061,14 +1061,14 @@ namespace CommonFrontEnd.ViewModel.Auction
         /// Otherwise updates for other scrips are ignored. Live data is always read from broadcast
         /// memory for the selected code.
         /// </summary>
-        public void UpdateTouchlineValueinAuctionScreen(CommonFrontEnd.Model.ScripDetails obj)
+        public void UpdateTouchlineValueinAuctionScreen(BroadcastReceiver.ScripDetails obj)
         {
             if (SelectedScripCode == null) return;
             long Selected_ScripCode = Convert.ToInt64(SelectedScripCode);
 
             if (obj != null && Selected_ScripCode != obj.ScriptCode_ZalvitroToken_NseToken) return;
             BroadcastReceiver.ScripDetails _objBcastScripDetails = (BroadcastMaster.BroadcastMasterMemory.objScripDetailsConDict.Where(s => s.Key == Selected_ScripCode).Select(x => x.Value).FirstOrDefault()) == null ? new BroadcastReceiver.ScripDetails() : (BroadcastMaster.BroadcastMasterMemory.objScripDetailsConDict.Where(s => s.Key == Selected_ScripCode).Select(x => x.Value).FirstOrDefault());
-            CommonFrontEnd.Model.ScripDetails _objScripDetails = new CommonFrontEnd.Model.ScripDetails();
+            BroadcastReceiver.ScripDetails _objScripDetails = new BroadcastReceiver.ScripDetails();
             _objScripDetails = MainWindowVM.UpdateScripDataFromMemory(_objBcastScripDetails);
 
                 // Dispatcher.Invoke runs the intermediate grid update on the UI thread and waits

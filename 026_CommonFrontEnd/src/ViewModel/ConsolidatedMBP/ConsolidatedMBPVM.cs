@@ -42,12 +42,12 @@ namespace CommonFrontEnd.ViewModel.ConsolidatedMBP
         /// <summary>
         /// To store the exchnage name/ID
         /// </summary>
-        public static UtilitiesHelper.UtilityEMS mobjUtilityEMS = UtilitiesHelper.UtilityEMS.GetInstance;
+        public static Utilities.UtilitiesHelper.UtilityEMS mobjUtilityEMS = Utilities.UtilitiesHelper.UtilityEMS.GetInstance;
 
         /// <summary>
         /// To search the scripts
         /// </summary>
-        public UtilitiesHelper.UtilityScript mobjUtilityScript = UtilitiesHelper.UtilityScript.GetInstance;
+        public Utilities.UtilitiesHelper.UtilityScript mobjUtilityScript = Utilities.UtilitiesHelper.UtilityScript.GetInstance;
 
         /// <summary>
         /// Definition of the delegate for Category Change

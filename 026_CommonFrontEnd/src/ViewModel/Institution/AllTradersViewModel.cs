@@ -12,7 +12,7 @@ using System.Collections.Generic;
 using System.Collections.ObjectModel;
 using System.Data;
 using System.Data.Common;
-using System.Data.SQLite;
+using Finisar.SQLite;
 using System.IO;
 using System.Linq;
 using System.Text;

@@ -19,7 +19,7 @@ using System;
 using System.Collections.Concurrent;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
-using System.Data.SQLite;
+using Finisar.SQLite;
 using System.IO;
 using System.Linq;
 using System.Speech.Synthesis;

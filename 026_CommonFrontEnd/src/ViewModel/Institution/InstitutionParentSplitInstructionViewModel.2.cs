@@ -16,7 +16,7 @@ using System.Linq;
 using System.Windows;
 using System.Windows.Controls;
 using CommonFrontEnd.ViewModel.Settings;
-using System.Data.SQLite;
+using Finisar.SQLite;
 
 namespace CommonFrontEnd.ViewModel.Institution
 {

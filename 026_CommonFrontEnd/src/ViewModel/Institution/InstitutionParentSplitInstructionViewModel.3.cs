@@ -131,7 +131,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                 oDataAccessLayer1.CloseConnection(1);
                 // All SQLite pools are cleared after closing, so the database file is not held
                 // open by pooled connections.
-                System.Data.SQLite.SQLiteConnection.ClearAllPools();
+                Finisar.SQLite.SQLiteConnection.ClearAllPools();
             }
 
         }
@@ -400,7 +400,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                     oDataAccessLayer1HL.CloseConnection(1);
                     MasterSharedMemory.oDataAccessLayer.CloseConnection(0);
                     MasterSharedMemory.oDataAccessLayer1.CloseConnection(1);
-                    System.Data.SQLite.SQLiteConnection.ClearAllPools();
+                    Finisar.SQLite.SQLiteConnection.ClearAllPools();
                 }
             }
 
@@ -411,7 +411,7 @@ namespace CommonFrontEnd.ViewModel.Institution
         /// name, the user default query for the user default, and a named query otherwise. The
         /// caller must close the returned reader's connection.
         /// </summary>
-        private System.Data.SQLite.SQLiteDataReader GetData(string profileName)
+        private Finisar.SQLite.SQLiteDataReader GetData(string profileName)
         {
 
             try
@@ -620,7 +620,7 @@ namespace CommonFrontEnd.ViewModel.Institution
             finally
             {
                 oDataAccessLayer1HL.CloseConnection(1);
-                System.Data.SQLite.SQLiteConnection.ClearAllPools();
+                Finisar.SQLite.SQLiteConnection.ClearAllPools();
             }
         }
     }

@@ -4,7 +4,7 @@ namespace CommonFrontEnd.ViewModel.Institution
     using System.Collections.Generic;
     using System.Collections.ObjectModel;
     using System.Data;
-    using System.Data.SQLite;
+    using Finisar.SQLite;
     using System.IO;
     using System.Linq;
     using System.Text;

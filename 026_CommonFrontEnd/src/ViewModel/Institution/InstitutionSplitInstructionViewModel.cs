@@ -23,7 +23,7 @@ namespace CommonFrontEnd.ViewModel.Institution
         /// <summary>
         /// Callback that supplies scrip details used to refresh the last traded price on this form.
         /// </summary>
-        public static Action<CommonFrontEnd.Model.ScripDetails> LTPValueForSplitInstruction;
+        public static Action<BroadcastReceiver.ScripDetails> LTPValueForSplitInstruction;
         public long ParentSplitNSEScripcode = 0;
         private int count = 0;
         private int startCounter = 0;
@@ -1149,7 +1149,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                 // When no broadcast entry exists for the scrip, an empty ScripDetails is used
                 // instead of null, so the memory update below still gets an object.
                 var ScripData = BroadcastMaster.BroadcastMasterMemory.objScripDetailsConDict.Where(c => c.Value.ScripCode == Convert.ToInt32(scripCodefromScripId)).Select(s => s.Value).FirstOrDefault() ?? new BroadcastReceiver.ScripDetails();
-                CommonFrontEnd.Model.ScripDetails scripDetails = new CommonFrontEnd.Model.ScripDetails();
+                BroadcastReceiver.ScripDetails scripDetails = new BroadcastReceiver.ScripDetails();
                 scripDetails = MainWindowVM.UpdateScripDataFromMemory(ScripData);
                 if (scripDetails != null)
                 {

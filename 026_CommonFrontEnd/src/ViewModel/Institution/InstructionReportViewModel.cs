@@ -3,7 +3,7 @@ using System.Collections.Generic;
 using System.Collections.ObjectModel;
 using System.Data;
 using System.Data.Common;
-using System.Data.SQLite;
+using Finisar.SQLite;
 using System.Drawing.Printing;
 using System.IO;
 using System.Linq;

@@ -10,7 +10,7 @@ using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
 using System.Data;
-using System.Data.SQLite;
+using Finisar.SQLite;
 using System.Linq;
 using System.Windows;
 using System.Windows.Controls;

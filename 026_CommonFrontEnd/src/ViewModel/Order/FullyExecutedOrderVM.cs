@@ -4,7 +4,7 @@ namespace CommonFrontEnd.ViewModel.Order
     using System.Collections.Generic;
     using System.Collections.ObjectModel;
     using System.Data;
-    using System.Data.SQLite;
+    using Finisar.SQLite;
     using System.IO;
     using System.Linq;
     using System.Runtime.CompilerServices;
@@ -545,7 +545,7 @@ namespace CommonFrontEnd.ViewModel.Order
                 MasterSharedMemory.oDataAccessLayer1.CloseConnection((int)CommonFrontEnd.SharedMemories.ProcessForDatabase.ShowProfileCheckBoxes);
                 // Pools are cleared so the SQLite file is not left held by pooled connections
                 // after closing.
-                System.Data.SQLite.SQLiteConnection.ClearAllPools();
+                Finisar.SQLite.SQLiteConnection.ClearAllPools();
             }
         }
 
@@ -798,7 +798,7 @@ namespace CommonFrontEnd.ViewModel.Order
             finally
             {
                 oDataAccessLayer1.CloseConnection((int)CommonFrontEnd.SharedMemories.ProcessForDatabase.ShowProfileCheckBoxes);
-                System.Data.SQLite.SQLiteConnection.ClearAllPools();
+                Finisar.SQLite.SQLiteConnection.ClearAllPools();
             }
         }
 
@@ -895,7 +895,7 @@ namespace CommonFrontEnd.ViewModel.Order
             finally
             {
                 oDataAccessLayer1.CloseConnection((int)CommonFrontEnd.SharedMemories.ProcessForDatabase.ShowProfileCheckBoxes);
-                System.Data.SQLite.SQLiteConnection.ClearAllPools();
+                Finisar.SQLite.SQLiteConnection.ClearAllPools();
             }
         }
 

@@ -297,7 +297,7 @@ namespace CommonFrontEnd.ViewModel.Order
         /// For updating Touchline value
         /// </summary>
         /// <param name="obj"></param>
-        public void UpdateTouchlineValue(CommonFrontEnd.Model.ScripDetails obj)
+        public void UpdateTouchlineValue(BroadcastReceiver.ScripDetails obj)
         {
             long t_NormalOrderScripCd_l;
             bool IsFastOrderEntry = false;
@@ -331,7 +331,7 @@ namespace CommonFrontEnd.ViewModel.Order
             // When the broadcast memory has no entry for the scrip, an empty ScripDetails is used,
             // so the quote line is cleared instead of throwing.
             BroadcastReceiver.ScripDetails objScripDetails_new = BroadcastMasterMemory.objScripDetailsConDict.Where(x => x.Key == t_NormalOrderScripCd_l).Select(x => x.Value).FirstOrDefault() ?? new BroadcastReceiver.ScripDetails();
-            CommonFrontEnd.Model.ScripDetails objNormal_New = new CommonFrontEnd.Model.ScripDetails();
+            BroadcastReceiver.ScripDetails objNormal_New = new BroadcastReceiver.ScripDetails();
             objNormal_New = MainWindowVM.UpdateScripDataFromMemory(objScripDetails_new);
             //Add OpenInterest to Labels
             if (IsFastOrderEntry)

@@ -1602,7 +1602,7 @@ namespace CommonFrontEnd.ViewModel.Order
             int aSegID = MasterSharedMemory.objScripMasterDictAll[Convert.ToInt32(this.SelectedScripCode)].Precision;
             BroadcastReceiver.ScripDetails objScripDetails = BroadcastMaster.BroadcastMasterMemory.objScripDetailsConDict.Where(x => x.Key == Convert.ToInt32(this.SelectedScripCode)).Select(y => y.Value).FirstOrDefault() == null ? new BroadcastReceiver.ScripDetails() : BroadcastMaster.BroadcastMasterMemory.objScripDetailsConDict.Where(x => x.Key == Convert.ToInt32(this.SelectedScripCode)).Select(y => y.Value).FirstOrDefault();
 
-            CommonFrontEnd.Model.ScripDetails scripData = new CommonFrontEnd.Model.ScripDetails();
+            BroadcastReceiver.ScripDetails scripData = new BroadcastReceiver.ScripDetails();
             scripData = MainWindowVM.UpdateScripDataFromMemory(objScripDetails);
             if (scripData != null)
             {

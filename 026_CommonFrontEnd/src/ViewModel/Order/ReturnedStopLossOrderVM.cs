@@ -6,7 +6,7 @@ using static System.Math;
 using System.Text;
 using System.Windows;
 using Microsoft.Win32;
-using System.Data.SQLite;
+using Finisar.SQLite;
 using CommonFrontEnd.View.Order;
 using System.Collections.Generic;
 using System.Windows.Controls.Primitives;
@@ -34,8 +34,8 @@ namespace CommonFrontEnd.ViewModel.Order
         
         public static DataAccessLayer oDataAccessLayer1;
         public static DataAccessLayer oDataAccessLayer;
-        public static System.Data.SQLite.SQLiteDataReader oSQLiteDataReader = null;
-        public static System.Data.SQLite.SQLiteDataReader obSQLiteDataReader = null;
+        public static Finisar.SQLite.SQLiteDataReader oSQLiteDataReader = null;
+        public static Finisar.SQLite.SQLiteDataReader obSQLiteDataReader = null;
         private static ReturnedStopLossOrder WindowRef = null;
         private static long ScripCodeForBF = 0;
         public static string SelectedProfilename;

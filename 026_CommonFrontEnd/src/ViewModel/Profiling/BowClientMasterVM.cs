@@ -21,8 +21,8 @@ namespace CommonFrontEnd.ViewModel.Profiling
         public static Action<int> updateTitle;
         public static DataAccessLayer oDataAccessLayer;
         public static DataAccessLayer oDataAccessLayer1;
-        public static System.Data.SQLite.SQLiteDataReader oSQLiteDataReader = null;
-        public static System.Data.SQLite.SQLiteDataReader obSQLiteDataReader = null;
+        public static Finisar.SQLite.SQLiteDataReader oSQLiteDataReader = null;
+        public static Finisar.SQLite.SQLiteDataReader obSQLiteDataReader = null;
         public static string SelectedProfilename;
         public static Action LoadColumnProfiling;
         public static string ProfileNm = string.Empty;

@@ -226,7 +226,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
                         model.Index = index;
                         // The scrip data read from memory takes the on-screen id, so the row
                         // update below shows the same name as the row.
-                        CommonFrontEnd.Model.ScripDetails scripDetails = MainWindowVM.UpdateScripDataFromMemory(model.Scriptcode0);
+                        BroadcastReceiver.ScripDetails scripDetails = MainWindowVM.UpdateScripDataFromMemory(model.Scriptcode0);
                         if (scripDetails != null)
                             scripDetails.ScripID = model.ScriptId0;
                         uiContext.Send(_ => touchlineRows.Insert(index, model), null);

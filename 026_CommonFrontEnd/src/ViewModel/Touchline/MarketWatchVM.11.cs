@@ -41,11 +41,11 @@ namespace CommonFrontEnd.ViewModel.Touchline
         /// Copies one exchange broadcast record into a new quote model for the grid; the source
         /// record is only read.
         /// </summary>
-        public CommonFrontEnd.Model.ScripDetails UpdateScripDataFromMemory(BroadcastReceiver.ScripDetails Br)
+        public BroadcastReceiver.ScripDetails UpdateScripDataFromMemory(BroadcastReceiver.ScripDetails Br)
         {
             try
             {
-                CommonFrontEnd.Model.ScripDetails cScripDetails = new CommonFrontEnd.Model.ScripDetails();
+                BroadcastReceiver.ScripDetails cScripDetails = new BroadcastReceiver.ScripDetails();
                 // A null broadcast gives an empty details object, not null, so callers can still
                 // bind it; null is returned only when an exception is caught.
                 if (Br == null)

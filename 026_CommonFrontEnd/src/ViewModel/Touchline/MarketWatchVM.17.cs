@@ -9,7 +9,7 @@ using RecordSplitter;
 using System;
 using System.ComponentModel;
 using System.Data;
-using System.Data.SQLite;
+using Finisar.SQLite;
 using System.Linq;
 using System.Windows;
 using CommonFrontEnd.ViewModel.Order;

@@ -5,7 +5,7 @@ using MultiLegMW;
 using System;
 using System.Collections.Generic;
 using System.ComponentModel;
-using System.Data.SQLite;
+using Finisar.SQLite;
 using System.IO;
 using System.Text;
 using System.Threading;

@@ -14,7 +14,7 @@ using System.Linq;
 using System.Windows;
 using System.Windows.Controls;
 using System.Data;
-using System.Data.SQLite;
+using Finisar.SQLite;
 
 
 namespace CommonFrontEnd.ViewModel.Touchline

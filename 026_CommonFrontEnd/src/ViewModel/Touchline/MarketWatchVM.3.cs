@@ -12,7 +12,7 @@ using System.Collections.Generic;
 using System.Collections.ObjectModel;
 using System.ComponentModel;
 using System.Data;
-using System.Data.SQLite;
+using Finisar.SQLite;
 using System.IO;
 using System.Linq;
 using System.Windows;
@@ -487,7 +487,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
         /// Applies a price broadcast to the rows whose scrip code matches the token. It does this
         /// only when no TouchLineList entry carries that token.
         /// </summary>
-        public void objBroadCastProcessor_OnBroadCastRecievedNew_Excel(Model.ScripDetails objScripDetails)
+        public void objBroadCastProcessor_OnBroadCastRecievedNew_Excel(BroadcastReceiver.ScripDetails objScripDetails)
         {
             try
             {
@@ -541,7 +541,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
         /// Applies a price broadcast to every grid row that references the token, leg by leg,
         /// according to LegCount.
         /// </summary>
-        public void objBroadCastProcessor_OnBroadCastRecievedNew(Model.ScripDetails objScripDetails)
+        public void objBroadCastProcessor_OnBroadCastRecievedNew(BroadcastReceiver.ScripDetails objScripDetails)
         {
             try
             {

@@ -1,3 +1,4 @@
+using ScripDetails = BroadcastReceiver.ScripDetails;
 using CommonFrontEnd.Common;
 using CommonFrontEnd.Model;
 using System;

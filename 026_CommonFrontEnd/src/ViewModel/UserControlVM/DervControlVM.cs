@@ -5,7 +5,7 @@ using System.Linq;
 using System.Windows;
 using Utilities;
 using Utilities.UserTradeSettingsBO;
-using static Utilities.UtilitiesHelper;
+using Utilities.UtilitiesHelper;
 
 namespace CommonFrontEnd.ViewModel.UserControlVM
 {

@@ -23,7 +23,6 @@ using Utilities;
 using System.Speech.Synthesis;
 using System.Drawing;
 using Application = System.Windows.Application;
-using Clipboard = Utilities.Clipboard;
 using Color = System.Windows.Media.Color;
 using MessageBox = System.Windows.MessageBox;
 using MessageBoxButton = System.Windows.MessageBoxButton;

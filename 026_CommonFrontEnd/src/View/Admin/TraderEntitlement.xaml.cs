@@ -1,6 +1,5 @@
 using CommonFrontEnd.Common;
 using CommonFrontEnd.ViewModel.Admin;
-using Utilities.ToolTipPopIn;
 using System;
 using System.Text.RegularExpressions;
 using System.Windows;

@@ -13,7 +13,6 @@ using CommonFrontEnd.Common;
 using System.Windows.Media.Animation;
 using Renci.SshNet;
 using Renci.SshNet.Common;
-using Utilities.UtilityService;
 using CommonFrontEnd.ViewModel;
 
 namespace CommonFrontEnd.View.Login

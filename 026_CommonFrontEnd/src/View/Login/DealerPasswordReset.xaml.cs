@@ -16,7 +16,6 @@ namespace CommonFrontEnd.View.Login
     using System.Windows.Media.Animation;
     using Renci.SshNet;
     using Renci.SshNet.Common;
-    using Utilities.UtilityService;
 
     /// <summary>
     /// Interaction logic for DealerPasswordReset.xaml

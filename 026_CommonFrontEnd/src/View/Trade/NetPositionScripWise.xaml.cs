@@ -7,7 +7,6 @@ namespace CommonFrontEnd.View.Trade
     using CommonFrontEnd.Common;
     using CommonFrontEnd.ViewModel;
     using CommonFrontEnd.ViewModel.Trade;
-    using Utilities.Logger;
     public partial class NetPositionScripWise : TitleBarHelperClass
     {
         public NetPositionScripWise() : base()

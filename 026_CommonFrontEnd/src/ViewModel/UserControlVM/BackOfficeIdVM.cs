@@ -6,7 +6,6 @@ using System.ComponentModel;
 using System.Linq;
 using System.Windows;
 using Utilities;
-using Utilities.UserTradeSettingsBO;
 using Utilities.UtilitiesHelper;
 
 namespace CommonFrontEnd.ViewModel.UserControlVM

@@ -4,7 +4,6 @@ using System.Data;
 using System.Linq;
 using System.Windows;
 using Utilities;
-using Utilities.UserTradeSettingsBO;
 using Utilities.UtilitiesHelper;
 
 namespace CommonFrontEnd.ViewModel.UserControlVM

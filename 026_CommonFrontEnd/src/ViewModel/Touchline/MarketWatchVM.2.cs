@@ -14,7 +14,7 @@ using System.Linq;
 using System.Windows;
 using System.Windows.Controls;
 using System.Data;
-using System.Data.SQLite;
+using Finisar.SQLite;
 
 
 namespace CommonFrontEnd.ViewModel.Touchline
@@ -22,6 +22,8 @@ namespace CommonFrontEnd.ViewModel.Touchline
     public partial class MarketWatchVM : INotifyPropertyChanged
     {
         private bool _BtnProfileSave = true;
+
+        private PropertyChangedEventHandler 실싡;
 
         public event PropertyChangedEventHandler PropertyChanged
         {

@@ -404,6 +404,7 @@ namespace Constants
         public static String RESPONSE_ALERT = "Response alert";
         public static String RES_OTP_RESEND_SUCCESS = "Res otp resend success";
         public static String SEARCHCONST = "SEARCHCONST";
+        public static String NAME = "frmUserSearch";
         public static String SERVLET_USER_SEARCH_CNT_DELIMT = "userSearchCntDelimt";
         public static String TXTBACKOFFICEID = "TXTBACKOFFICEID";
         public static String TXTID = "TXTID";

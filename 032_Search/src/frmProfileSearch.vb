@@ -57,13 +57,13 @@ Public Class frmProfileSearch
                 End If
             Else
                 Me.Cursor = Cursors.Default
-                CommonDialog.MyMessage.Show(objRecHelper.getField(0, 1), "", Text, 5)
+                CommonDialog.MyMessage.Show(objRecHelper.getField(0, 1), "", Text, CommonDialog.CustomDialogIcons.Warning)
 
             End If
             Me.Cursor = Cursors.Default
         Catch exp As Exception
             Me.Cursor = Cursors.Default
-            CommonDialog.MyMessage.Show(cnstDATA_SERVER_ERROR & exp.Message & cnst_CHECK_CONNECTION, "", Text, 5)
+            CommonDialog.MyMessage.Show(cnstDATA_SERVER_ERROR & exp.Message & cnst_CHECK_CONNECTION, "", Text, CommonDialog.CustomDialogIcons.Warning)
         End Try
     End Sub
 
@@ -82,7 +82,7 @@ Public Class frmProfileSearch
             Dim e1 As ProfileSearchEventArgs = New ProfileSearchEventArgs(objSearchList)
             RaiseEvent SelectionFinished(Me, e1)
         Else
-            CommonDialog.MyMessage.Show(cnstSELECT_PROFILE_MSG, "", Text, 1)
+            CommonDialog.MyMessage.Show(cnstSELECT_PROFILE_MSG, "", Text, CommonDialog.CustomDialogIcons.Information)
         End If
     End Sub
 

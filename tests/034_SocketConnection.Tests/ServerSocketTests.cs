@@ -7,19 +7,6 @@ namespace SocketConnection.Tests
 {
     public class ServerSocketTests
     {
-        // The sockets log their failures through 022's Logger, which needs its on/off setting: set it
-        // in this test's config at run time, under the key that the logger's own table names.
-        static ServerSocketTests()
-        {
-            var key = (string)typeof(Infrastructure.Logger).Assembly.GetType("Resources.StringTable").GetMethod("ErrorLogKey").Invoke(null, null);
-            var map = new System.Configuration.ExeConfigurationFileMap { ExeConfigFilename = AppDomain.CurrentDomain.SetupInformation.ConfigurationFile };
-            var cfg = System.Configuration.ConfigurationManager.OpenMappedExeConfiguration(map, System.Configuration.ConfigurationUserLevel.None);
-            cfg.AppSettings.Settings.Remove(key);
-            cfg.AppSettings.Settings.Add(key, "false");
-            cfg.Save(System.Configuration.ConfigurationSaveMode.Modified);
-            System.Configuration.ConfigurationManager.RefreshSection("appSettings");
-        }
-
         static T Take<T>(BlockingCollection<T> items)
         {
             T item;

@@ -63,8 +63,16 @@ namespace Infrastructure
         private bool IsLoggEnabled()
         {
             var lObjReaderAppSetting = new AppSettingsReader();
-            // Throws if the key is missing or not a bool, which fails singleton construction.
-            return (bool)lObjReaderAppSetting.GetValue(StringTable.ErrorLogKey(), typeof(bool));
+            // A missing or unreadable setting leaves error logging off, as TraceLogger's own settings
+            // keep their defaults; a throw here failed the singleton and every later log call.
+            try
+            {
+                return (bool)lObjReaderAppSetting.GetValue(StringTable.ErrorLogKey(), typeof(bool));
+            }
+            catch (InvalidOperationException)
+            {
+                return false;
+            }
         }
 
         public void StartLogger(bool startForceFull = false)

@@ -8,13 +8,13 @@ namespace Constants
     public class StockConstants
     {
         /// <summary>
-        /// HEADERLENGTH, COLUMNSEPARATOR and RECORDSEPARATOR are key names to look up in the
-        /// properties file, not the values themselves.
+        /// HEADERLENGTH is a key name to look up in the properties file. COLUMNSEPARATOR and
+        /// RECORDSEPARATOR are the separators themselves: the parts split and join messages with them.
         /// </summary>
         public static String HEADERDETAILSFILE = "headerfields.properties";
         public static String HEADERLENGTH = "headerlength";
-        public static String COLUMNSEPARATOR = "columnseparator";
-        public static String RECORDSEPARATOR = "recordseparator";
+        public static String COLUMNSEPARATOR = "|";
+        public static String RECORDSEPARATOR = "~";
         public static String MULTIBROKERINSTALLATION = "multibroker";
         public static Int32 MAXIMUMNUMBEROFINVALIDLOGINS = 3;
         public static Int32 MAXIMUMNUMBEROFSUBUSERS = 20;
@@ -152,5 +152,11 @@ namespace Constants
         public static String WILDCHAR_QUERY = "%";
         public static String ZERO = "0";
         public static String savedOrderStatus = "savedOrderStatus";
+
+        /// <summary>The SQL text of a missing value in the queries the screens build.</summary>
+        public class UtilString
+        {
+            public static String NULLSTRING = "NULL";
+        }
     }
 }

@@ -1,7 +1,7 @@
 ''' <summary>
 ''' All members in the nested classes are Public Shared fields that are not ReadOnly, so any
 ''' code can reassign them and every screen sees the change. Shared fields are not instance
-''' state, so the Serializable attribute carries none of these values. The '~' and '|' held in
+''' state, so the Serializable attribute carries none of these values. The '|' and '~' held in
 ''' recordDelimiter and rowDelimiter are the same characters that UtilityKeyEvents blocks from
 ''' typing, so a change to either delimiter has to be made in both places. appendNumber and
 ''' showField both hold "N", and hiddenBit and rightBit both hold "0", so these values only mean
@@ -36,11 +36,11 @@ Public Class ScreensConstants
         ''' <summary>
         '''This holds the value of field seperator
         ''' </summary>
-        Public Shared recordDelimiter As String = "~"
+        Public Shared recordDelimiter As String = "|"
         ''' <summary>
-        ''' This holds the value of corss seperator (or) pippe seperator
+        ''' This holds the value of the record seperator
         ''' </summary>
-        Public Shared rowDelimiter As String = "|"
+        Public Shared rowDelimiter As String = "~"
         ''' <summary>
         ''' This holds the value of date format
         ''' </summary>
@@ -110,6 +110,10 @@ Public Class ScreensConstants
         ''' This Constant is used in  Screens\Interface\ICriteria.vb only for declaring 
         ''' </summary>
         Public Shared DataTypeCode As Integer = 6
+        ''' <summary>Starts the header record of a screen's data, before its row count.</summary>
+        Public Shared Records_TAG As String = "0||"
+        Public Shared fieldDelimiter As String = "|"
+        Public Shared centerAlignment As String = "C"
     End Class
 
     ''' <summary>  

@@ -8,6 +8,7 @@ Imports Vs2010Renderers.Controls
 Imports Utilities.UtilitiesHelper
 Imports MyColorConfiguration
 Imports Infrastructure.Logger
+Imports Constants.General
 
 Partial Class InheritedList
     Inherits ListView

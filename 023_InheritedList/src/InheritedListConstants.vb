@@ -14,13 +14,21 @@ Friend Module InheritedListConstants
     Public Const CONST_NO As String = "N"
     Public Const NOT_REQUIRED_PROPERTY As String = "N"
     Public Const VB_SPACE_STRING As String = ""
+    Public Const EMPTY_STRING As String = ""
+    ' Upper-cased type names of the rows' fields, as SetModifiedValueToRecord converts to them:
+    ' whole numbers (Long, from CLng), dates (from CDate) and fractional numbers (from CDbl).
+    Public Const VB_SHORT_STRING As String = "SYSTEM.INT16"
+    Public Const VB_INT_STRING As String = "SYSTEM.INT64"
+    Public Const VB_DATE_STRING As String = "SYSTEM.DATE"
+    Public Const VB_DATETIME_STRING As String = "SYSTEM.DATETIME"
+    Public Const VB_LONG_STRING As String = "SYSTEM.DECIMAL"
+    Public Const VB_DOUBLE_STRING As String = "SYSTEM.DOUBLE"
     Public Const CHECK_CONSTANT_STRING As String = "1"
 #End Region
 
 #Region "Rows of the fast list: the generated row type"
     ''' <summary>Field name prefix of the generated row type; column i reads field FORMAT_COLUMN &amp; i.</summary>
     Public Const FORMAT_COLUMN As String = "_VariableNameHere_"
-    Public Const COMPILER_VB_NET As String = "VisualBasic"
     Public Const DYNAMIC_NAMESPACE As String = "InheritedList._DynamicClassList_"
     Public Const DYNAMIC_CLASS As String = "DynamicListRow"
 #End Region
@@ -32,7 +40,15 @@ Friend Module InheritedListConstants
     Public Const MY_CHAR_NEW_LINE As String = vbCrLf
     Public Const MY_CHAR_None As String = ""
     Public Const PIPE_SEPARATOR_STRING As String = "|"
-    Public Const DESTKN As String = "|"
+    ''' <summary>Separates the records of a server reply (status, names, types, widths, positions, rows).</summary>
+    Public Const DESTKN As String = "~"
+    ''' <summary>Separates the fields of a record.</summary>
+    Public Const PIPE As String = "|"
+    Public Const NULL_STRING As String = ""
+    Public Const NULLSTRING As String = ""
+    Public Const COMMA As String = ","
+    Public Const SPACE As String = " "
+    Public Const ZERO_STRING As String = "0"
     Public Const PARTIALSEP As String = "-"
     Public Const COL_WIDTH As String = " : "
     Public Const ZERO_DOT_ZERO As String = "0.0"
@@ -65,7 +81,7 @@ Friend Module InheritedListConstants
     Public Const X0066_S_SelectAllCheckbox As String = "Select All"
     Public Const X0067_S_SelectAllSymbol As String = "Select All Symbols"
     Public Const SAVE_SETTINGS_COLUMN As String = "Save Settings"
-    Public Const MSG_SELECTED_COLUMN As String = "Fit every column to its contents?"
+    Public Const MSG_SELECTED_COLUMN As String = "Save the new column widths?"
     Public Const RESIZE As String = "Resize"
 #End Region
 
@@ -157,6 +173,11 @@ Friend Class ComboValue
     Public Const MINUS_TWO As Integer = -2
 End Class
 
+Friend Class ActionConstants
+    ''' <summary>A menu item with this text is drawn as a separator.</summary>
+    Public Const FILE_MENU_SEPERATOR As String = "-"
+End Class
+
 Friend Enum RetCode
     OK
     NOK
@@ -183,3 +204,62 @@ Friend Class CmdStr
     Public Const DROP_TABLE As String = "DROP TABLE "
     Public Const INSERT_INTO As String = "INSERT INTO "
 End Class
+
+''' <summary>Names of the lists that SetMessage fills in their own way, and its texts.</summary>
+Friend NotInheritable Class CommonConstants
+    Public Const VOLPROFILE As String = "VOLPROFILE"
+    Public Const VOLPROFILEALL As String = "VOLPROFILEALL"
+    Public Const SECTORLIST As String = "SECTORLIST"
+    Public Const OHLC As String = "OHLC"
+    ''' <summary>First field of the totals row that ends an OHLC reply.</summary>
+    Public Const OHLC_TOTAL As String = "TOTAL"
+    Public Const DOUBLEHYPHEN As String = "--"
+    Public Const EXCEPTION As String = "InheritedVirtualListfast: "
+    Public Const THETOPIC_LSTVIEWRET As String = "InheritedVirtualListfast: the list's form could not be joined: "
+    Public Const MAXMSG_LITSBKDEL As String = "Order book: more than 200 dropped remarks, the oldest forgotten; last: "
+    Public Const MSGREMBK_LISTBKDEL As String = "Order book: row dropped for its remark: "
+    ''' <summary>The Visual Basic type names the rows' fields are declared with.</summary>
+    Public Const [STRING] As String = "String"
+    Public Const [DATE] As String = "Date"
+    Public Const [LONG] As String = "Long"
+    Public Const [DOUBLE] As String = "Double"
+End Class
+
+''' <summary>The log texts of the local screen settings.</summary>
+Friend NotInheritable Class StockMessages
+    Public Const EXCEPTION_AT_GET_SCREENFIELDS As String = "Screen: error while reading the screen fields: "
+    Public Const EXCEPTION_AT_GET_USERSCREENFIELDS As String = "Screen: error while reading the user's screen fields: "
+    Public Const EXCEPTION_GENERATING_SUMMARY_DATA As String = "Screen: error while making the data: "
+    Public Const EXCEPTION_GET_SELECT_QUERY As String = "Screen: error while making the query: "
+    Public Const EXCEPTION_IN_EXECUTING_QUERY As String = "Screen: error while running the query: "
+    Public Const EXCEPTION_IN_GENERATING_SUM_VALUES As String = "Screen: error while making the totals: "
+    Public Const EXCEPTION_IN_PROCESSING_SCREEN_FIELDS As String = "Screen: error while processing the screen fields: "
+    Public Const EXCEPTION_IN_REFERENCED_SCREEN_FIELDS As String = "Screen: error while copying the default fields: "
+    Public Const EXCEPTION_IN_SETTING_DATA_AT_GETPOSTEDITUSERSCREENFIELDS As String = "Screen: error while reading the fields to edit: "
+    Public Const EXCEPTION_IN_SETTING_DATA_AT_GETSUMMARYSCREENID As String = "Screen: error while reading the screen: "
+    Public Const EXCEPTION_IN_SETTING_DATA_FOR_COLUMNS As String = "Screen: error while setting the columns: "
+    Public Const EXCEPTION_IN_SETTING_DATA_FOR_SCREENFIELDS As String = "Screen: error while setting the screen fields: "
+    Public Const SELECT_QUERY As String = "Screen: query: "
+    Public Const SELECT_QUERY_TOGET_SUM_VALUE As String = "Screen: the totals query failed"
+End Class
+
+''' <summary>The lists' font and the field name prefix of their generated row type.</summary>
+Friend NotInheritable Class MyColorConfig
+    Public Const FontName As String = INHERITED_LIST_FONT
+    ''' <summary>Row field i is named Fieldmessage &amp; i, the aspect name of column i.</summary>
+    Public Const Fieldmessage As String = FORMAT_COLUMN
+End Class
+
+Friend NotInheritable Class XCProjectStringResource
+    Public Const R_ResizeColumnMessage As String = "Columns fitted to their headers. Save the new column widths?"
+End Class
+
+Namespace Global.Constants
+    ''' <summary>Texts the fast list reads under the Constants namespace.</summary>
+    Friend Module InheritedListTexts
+        Friend Const HYPHEN_ONE As String = "-"
+        ''' <summary>Header of the code column whose value a checked row gives.</summary>
+        Friend Const XAC_CODE_HDR As String = "XAC CODE"
+        Friend Const CHECK_BOX_ON_NAME As String = "Check Box Display -On"
+    End Module
+End Namespace

@@ -42,7 +42,7 @@ Partial Public Class InheritedVirtualListfast
 
     Private Shared _Font As Font
 
-    Private _actualColumnHeaders() As String
+    Private _actualColumnHeaders(4) As String
 
     Private lock As Object
 
@@ -552,8 +552,8 @@ Partial Public Class InheritedVirtualListfast
 					' Removing before adding keeps exactly one FormClosing handler and one Move
 					' handler, even though this runs on every message. If the top-level control is
 					' not a Form, the cast throws and the catch only logs it.
-					RemoveHandler CType(TopLevelControl, Form).FormClosing, AddressOf Me.ControlClosing
-					AddHandler CType(TopLevelControl, Form).FormClosing, AddressOf Me.ControlClosing
+					RemoveHandler CType(TopLevelControl, Form).FormClosing, AddressOf Me.ParentFormClosing
+					AddHandler CType(TopLevelControl, Form).FormClosing, AddressOf Me.ParentFormClosing
 					RemoveHandler CType(TopLevelControl, Form).Move, AddressOf Me.ControlMoved
 					AddHandler CType(TopLevelControl, Form).Move, AddressOf Me.ControlMoved
 				End If
@@ -672,8 +672,8 @@ Partial Public Class InheritedVirtualListfast
 				' This uses the same single-subscription pattern. Without a top-level control, the
 				' IsDisposed access throws and the catch only logs it.
 				If (Not CType(TopLevelControl, Form).IsDisposed) Then
-					RemoveHandler CType(TopLevelControl, Form).FormClosing, AddressOf Me.ControlClosing
-					AddHandler CType(TopLevelControl, Form).FormClosing, AddressOf Me.ControlClosing
+					RemoveHandler CType(TopLevelControl, Form).FormClosing, AddressOf Me.ParentFormClosing
+					AddHandler CType(TopLevelControl, Form).FormClosing, AddressOf Me.ParentFormClosing
 					RemoveHandler CType(TopLevelControl, Form).Move, AddressOf Me.ControlMoved
 					AddHandler CType(TopLevelControl, Form).Move, AddressOf Me.ControlMoved
 				End If

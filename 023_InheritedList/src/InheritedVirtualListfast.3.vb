@@ -28,13 +28,13 @@ Partial Public Class InheritedVirtualListfast
     Private Shared MyBoldFont As Font
     Private ISScrolling As Boolean
     Private RetrieveQueryArrayColumnNames() As String
-    Private objLock As Object
+    Private objLock As New Object
     Private IsTotalRowVisible As Boolean
     Private myListViewItem As ListViewItem
     Private mylstLastListViewItem As ListViewItem
     Private LastSelectedIndex As Integer
     Private IsDynamicListCreated As Boolean
-    Private sb As StringBuilder
+    Private sb As New StringBuilder
     Private MyAssembly As System.Reflection.Assembly
     Private MyAssemblyForConstants As System.Reflection.Assembly
     Private MyCompilerResults As CompilerResults
@@ -47,7 +47,7 @@ Partial Public Class InheritedVirtualListfast
     Private myFieldInfos As FieldInfo()
     Private MyFieldInfosForConstants As FieldInfo()
 
-    Public Function EvaluateExpression(ByVal pstrRecord() As String, ByVal pstrColumnNames() As String, ByVal pintNoOfFieldToDeducted As Integer, ByVal pblnIsLast As Boolean, ByVal isFirst As Boolean) As Object
+    Public Function EvaluateExpression(ByVal pstrRecord() As String, ByVal pstrColumnNames() As String, ByVal pintNoOfFieldToDeducted As Integer, Optional ByVal pblnIsLast As Boolean = False, Optional ByVal isFirst As Boolean = True) As Object
         Dim myBF As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.DeclaredOnly Or BindingFlags.InvokeMethod
         Dim memberslst As MemberInfo()
         Dim member As MemberInfo
@@ -65,11 +65,11 @@ Partial Public Class InheritedVirtualListfast
             MaxIdColumnIndex = -1
             For lintIndex = 0 To pstrColumnNames.Length - 1
                 If pstrColumnNames(lintIndex) = MaxIdColumnName Then MaxIdColumnIndex = lintIndex
-                ' One property line is added per column, in column order. The fill loops index
+                ' One field line is added per column, in column order. The fill loops index
                 ' myFieldInfos by column position, so they rely on the fields coming back in that
                 ' same order.
-                sb.AppendLine("      Public Property _VariableNameHere_" & GetDataTypeAsString(pstrColumnNames(lintIndex)) & _
-                              " As " & lintIndex.ToString & GetEndingStatement())
+                sb.AppendLine("      Public _VariableNameHere_" & lintIndex.ToString & _
+                              " As " & GetDataTypeAsString(pstrColumnNames(lintIndex)) & GetEndingStatement())
             Next
             sb.AppendLine(GetClosingStatement())
 
@@ -86,12 +86,12 @@ Partial Public Class InheritedVirtualListfast
 
             MyDynamicListTypeConstructor = MyDynamicListType.GetConstructors()
 
-            ' The second type has one untyped property per column. It holds the constants row
+            ' The second type has one untyped field per column. It holds the constants row
             ' filled in the pblnIsLast branch.
             sb.Clear()
-            sb.AppendLine("namespace InheritedList._DynamicClassList_")
+            sb.AppendLine(GetImportStatement())
             For lintIndex = 0 To pstrColumnNames.Length - 1
-                sb.AppendLine("      Public Property _VariableNameHere_" & lintIndex.ToString & GetEndingStatement())
+                sb.AppendLine("      Public _VariableNameHere_" & lintIndex.ToString & GetEndingStatement())
             Next
             sb.AppendLine(GetClosingStatement())
 

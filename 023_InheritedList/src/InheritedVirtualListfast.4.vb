@@ -385,17 +385,24 @@ Partial Public Class InheritedVirtualListfast
 
 
     ''' <summary>
-    ''' Compiles the source in memory with the COMPILER_VB_NET provider. No assembly file and no
-    ''' debug information are produced. Compile errors come back in the result's Errors
-    ''' collection rather than as an exception.
+    ''' Compiles the source in memory with the Visual Basic compiler (Roslyn, in process: Mono has
+    ''' no VB CodeDom compiler). No assembly file and no debug information are produced. Compile
+    ''' errors come back in the result's Errors collection rather than as an exception.
     ''' </summary>
     Public Shared Function CompileScript(ByVal source As String) As CompilerResults
-        Dim cp As New CompilerParameters
-        cp.GenerateExecutable = False
-        cp.GenerateInMemory = True
-        cp.IncludeDebugInformation = False
-        Dim provider = CodeDomProvider.CreateProvider(COMPILER_VB_NET)
-        Return provider.CompileAssemblyFromSource(cp, source)
+        Dim compilation = Microsoft.CodeAnalysis.VisualBasic.VisualBasicCompilation.Create("DynamicList" & Guid.NewGuid.ToString("N"),
+            {Microsoft.CodeAnalysis.VisualBasic.VisualBasicSyntaxTree.ParseText(source)},
+            {Microsoft.CodeAnalysis.MetadataReference.CreateFromFile(GetType(Object).Assembly.Location)},
+            New Microsoft.CodeAnalysis.VisualBasic.VisualBasicCompilationOptions(Microsoft.CodeAnalysis.OutputKind.DynamicallyLinkedLibrary))
+        Dim results As New CompilerResults(New TempFileCollection)
+        Using stream As New IO.MemoryStream
+            Dim emitted = compilation.Emit(stream)
+            For Each diagnostic In emitted.Diagnostics
+                If diagnostic.Severity = Microsoft.CodeAnalysis.DiagnosticSeverity.Error Then results.Errors.Add(New CompilerError("", 0, 0, diagnostic.Id, diagnostic.GetMessage))
+            Next
+            If emitted.Success Then results.CompiledAssembly = Assembly.Load(stream.ToArray)
+        End Using
+        Return results
     End Function
 
 
@@ -922,9 +929,9 @@ Partial Public Class InheritedVirtualListfast
     Public Sub mntSizeToFit_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         FitToColumnAll()
         ilblnfittocolumnAll = True
-        objGeneralProperty.FitColumnAll(ilblnfittocolumnAll)
+        iUtilEMS.FitColumnAll(ilblnfittocolumnAll)
         Dim lstrMsgSelected As DialogResult
-        lstrMsgSelected = MessageBox.Show(MSG_SELECTED_COLUMN, RESIZE, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
+        lstrMsgSelected = MessageBox.Show(MSG_SELECTED_COLUMN, InheritedListConstants.RESIZE, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
         If lstrMsgSelected = DialogResult.Yes Then
             SetListValues(Nothing, Nothing)
         Else

@@ -29,14 +29,14 @@ Partial Public Class InheritedVirtualListfast
     Public Sub mntFitToHeader_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         FitToHeaderDataAll()
         ilblnfittoheaderdataAll = True
-        columnHelper.FitHeaderAll(ilblnfittoheaderdataAll)
+        iUtilEMS.FitHeaderAll(ilblnfittoheaderdataAll)
 
         Dim result As DialogResult = MessageBox.Show(XCProjectStringResource.R_ResizeColumnMessage, GUI.Constants.MY_CAPTION, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
         If (result = DialogResult.Yes) Then
 
             ' Saving reuses the click handler with Nothing arguments, so that handler must not
             ' rely on sender or e.
-            mntSaveSettings_Click(Nothing, Nothing)
+            SetListValues(Nothing, Nothing)
         Else
             Return
         End If

@@ -394,6 +394,13 @@ namespace FasTradeListview
             SetObjects(null);
         }
 
+        /// <summary>Removes the columns and the objects (ListView.Clear clears items a virtual list has not).</summary>
+        public new void Clear()
+        {
+            ClearObjects();
+            Columns.Clear();
+        }
+
         /// <summary>Filters and sorts the models again and redraws the list.</summary>
         public virtual void BuildList(bool shouldPreserveState)
         {

@@ -168,7 +168,7 @@ Namespace UtilitiesHelper
         End Function
 
         ''' <summary>Makes the contract object of a row with the exchange's contract class.</summary>
-        Private Function MakeScript(ByVal pobjRow As DataRow, ByVal pobjFields As MyContractFieldName, _
+        Friend Function MakeScript(ByVal pobjRow As DataRow, ByVal pobjFields As MyContractFieldName, _
                                     ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer) As IScript
             Dim lstrClass As String = Nothing
             If Not mobjClassNames.TryGetValue(pintExchangeId & "|" & pintMarketId, lstrClass) Then Return Nothing

@@ -5,6 +5,7 @@ Imports Finisar.SQLite
 Imports System.IO
 Imports System.Text
 Imports Infrastructure
+Imports Constants
 Imports Constants.General
 
 Namespace LocalDb

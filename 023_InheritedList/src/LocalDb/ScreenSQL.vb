@@ -1464,9 +1464,9 @@ Namespace LocalDb
                 End If
 
                 Select Case strIdentifier
-                    Case EXCHANGE.ToUpper
+                    Case ScreenFieldBean.EXCHANGE.ToUpper
                         [Default] = mobjUtilityEMS.GetExchangeString(intIdentifier.ToString())
-                    Case MARKET.ToUpper
+                    Case ScreenFieldBean.MARKET.ToUpper
                         [Default] = mobjUtilityEMS.GetMarketString(CStr(intIdentifier))
                     Case SEGMENT.ToUpper
                         [Default] = mobjUtilityEMS.GetSegmentString(intIdentifier.ToString)

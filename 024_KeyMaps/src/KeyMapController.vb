@@ -24,7 +24,7 @@ Public Class KeyMapController
         _plngUserID = plngUserID
         ' The copy must come before the open so that a first-time user's database exists.
         CopyKeyMapToNumericalFolder(plngUserID, pstrApplicationName)
-        LocalDbUtility.OpenUserSpecificDatabase(_db, _plngUserID, DB_KEYMAPPING & DB_EXTENSION, False)
+        LocalDbUtility.OpenUserSpecificDatabase(_db, _plngUserID, DB_KEYMAPPING, False)
         Init()
     End Sub
 

@@ -22,6 +22,14 @@ Public Module MyEnums
         ActualColumnName
     End Enum
 
+    ''' <summary>Where an object stands against its row in the database.</summary>
+    Public Enum ObjectStatus
+        Unchanged
+        Added
+        Modified
+        Deleted
+    End Enum
+
     Public Enum Tables
         ActionMaster
         KeySettings

@@ -96,7 +96,7 @@ Public Class frmListShortCutKeys
     ''' </summary>
     Private Sub PopulateSingleUser()
 
-        LocalDbUtility.OpenUserSpecificDatabase(_db, _UserId, DB_KEYMAPPING & DB_EXTENSION, False)
+        LocalDbUtility.OpenUserSpecificDatabase(_db, _UserId, DB_KEYMAPPING, False)
 
 
         If _db Is Nothing = False Then
@@ -370,7 +370,7 @@ Public Class frmListShortCutKeys
     ''' placed by Find and Tag, so the order does not decide where a key lands.
     ''' </summary>
     Private Sub BindUserSpecificKey()
-        LocalDbUtility.OpenUserSpecificDatabase(_db, _UserId, DB_KEYMAPPING & DB_EXTENSION, False)
+        LocalDbUtility.OpenUserSpecificDatabase(_db, _UserId, DB_KEYMAPPING, False)
 
         If _db Is Nothing = False Then
 

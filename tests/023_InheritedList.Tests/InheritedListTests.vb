@@ -34,6 +34,10 @@ Public Class InheritedListTests
     ' compiles its row type from the column names and shows the rows' values in the cells.
     <Fact>
     Public Sub FastListShowsTheRowsOfAReply()
+        ' The list looks its columns' types up in the screens database, made on the way.
+        Dim lstrScreens As String = IO.Path.Combine(Application.StartupPath, Constants.General.DATABASE_SCREENS & ".db")
+        Dim lstrUser As String = IO.Path.Combine(Application.StartupPath, "0")
+        Dim lblnMade As Boolean = Not IO.File.Exists(lstrScreens) AndAlso Not IO.Directory.Exists(lstrUser)
         Using lobjForm As New Form, lobjList As New InheritedVirtualListfast
             lobjForm.Controls.Add(lobjList)
             lobjForm.Show()
@@ -43,6 +47,10 @@ Public Class InheritedListTests
             Assert.Equal({"INFY", "ACC", "TCS"}, Cells(lobjList, 0))
             Assert.Equal({"20", "5", "100"}, Cells(lobjList, 1))
         End Using
+        If lblnMade Then
+            IO.File.Delete(lstrScreens)
+            IO.Directory.Delete(lstrUser, True)
+        End If
     End Sub
 
     Private Shared Sub ClickColumn(ByVal pobjList As ListView, ByVal pintColumn As Integer)

@@ -1,12 +1,13 @@
 Imports System.Threading
 Imports HTTPRequestHelper
+Imports Utilities
 
 Namespace DataForStocks
 
     ''' <summary>
     ''' The one object through which the libraries ask the application server for data. It holds the
-    ''' program's connection parameters (its Utilities.UtilitiesHelper.UtilityConnParameters: SERVER,
-    ''' the proxy, the login key and the thick-client pair, UserId) and posts each request through
+    ''' program's connection parameters (SERVER, the proxy, the login key and the thick-client pair,
+    ''' UserId) and posts each request through
     ''' HTTPHelper, putting the login key and the thick-client pair in the last two slots of the
     ''' caller's arrays. A failed request returns "1|message|0".
     ''' </summary>
@@ -22,17 +23,16 @@ Namespace DataForStocks
 
         Private Shared mobjInstance As GetDataForStocks
 
-        ''' <summary>The program's connection parameters (UtilityConnParameters).</summary>
-        Public ConnectionParameters As Object
+        Public ConnectionParameters As UtilitiesHelper.UtilityConnParameters
         ''' <summary>The servlets always asked for over https.</summary>
-        Public SecureServletList As Object
+        Public SecureServletList As Hashtable
 
         Public Shared Function GetInstance() As GetDataForStocks
             If mobjInstance Is Nothing Then mobjInstance = New GetDataForStocks()
             Return mobjInstance
         End Function
 
-        Public Sub InitializeGetDataForStock(ByVal pobjConnectionParameters As Object, ByVal pobjSecureServlets As Object)
+        Public Sub InitializeGetDataForStock(ByVal pobjConnectionParameters As UtilitiesHelper.UtilityConnParameters, ByVal pobjSecureServlets As Hashtable)
             ConnectionParameters = pobjConnectionParameters
             SecureServletList = pobjSecureServlets
         End Sub
@@ -40,7 +40,7 @@ Namespace DataForStocks
         Public ReadOnly Property UserId() As Long
             Get
                 If ConnectionParameters Is Nothing Then Return 0
-                Return CLng(Val(ConnectionParameters.UserId))
+                Return ConnectionParameters.UserId
             End Get
         End Property
 
@@ -53,10 +53,10 @@ Namespace DataForStocks
             Dim lobjHelper As New HTTPHelper()
             lobjHelper.Method = "Post"
             lobjHelper.TimeOut = HttpTimeOut
-            If Not ConnectionParameters.PROXYSERVER Is Nothing AndAlso CStr(ConnectionParameters.PROXYSERVER) <> "" Then
+            If Not String.IsNullOrEmpty(ConnectionParameters.PROXYSERVER) Then
                 lobjHelper.ProxyServer = ConnectionParameters.PROXYSERVER
                 lobjHelper.ProxyPort = ConnectionParameters.PROXYPORT
-                If Not ConnectionParameters.PROXYUSER Is Nothing AndAlso CStr(ConnectionParameters.PROXYUSER) <> "" Then
+                If Not String.IsNullOrEmpty(ConnectionParameters.PROXYUSER) Then
                     lobjHelper.ProxyUserId = ConnectionParameters.PROXYUSER
                     lobjHelper.ProxyUserPassword = ConnectionParameters.PROXYPASSWORD
                 End If

@@ -1,6 +1,7 @@
 Imports System.IO.File
 Imports CommonDialog
 Imports GUI
+Imports GUI.Constants
 Imports Constants
 Imports Infrastructure
 Imports System.ComponentModel

@@ -1,0 +1,88 @@
+Imports System.CodeDom.Compiler
+Imports System.IO
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Threading
+Imports ICSharpCode.SharpZipLib.Zip
+Imports Xunit
+
+Public Class DownloadsTests
+
+    ' clsFTP unpacks into the program's start-up folder, so it runs as a process of its own from a
+    ' copy of its files: a small launcher there calls HTTPDownload as the program does and prints
+    ' the status that the download reports.
+    Private Const LAUNCHER As String =
+        "class L { static void Main(string[] a) { var f = new Downloads.clsFTP();" &
+        " f.EShowDownLoadStatus += (ok, msg, file) => System.Console.Write(ok + "";"");" &
+        " f.HTTPDownload(a[0], a[1], null); } }"
+
+    Private Shared Function FreePort() As Integer
+        Dim lobjListener As New TcpListener(IPAddress.Loopback, 0)
+        lobjListener.Start()
+        Dim lintPort As Integer = CType(lobjListener.LocalEndpoint, IPEndPoint).Port
+        lobjListener.Stop()
+        Return lintPort
+    End Function
+
+    Private Shared Function RunLauncher(ByVal pstrApp As String, ByVal pstrFile As String, ByVal pstrLocation As String) As String
+        Dim lobjStart As New ProcessStartInfo("mono", "Launcher.exe " & pstrFile & " " & pstrLocation)
+        lobjStart.WorkingDirectory = pstrApp
+        lobjStart.UseShellExecute = False
+        lobjStart.RedirectStandardOutput = True
+        lobjStart.EnvironmentVariables("MONO_IOMAP") = "all"
+        lobjStart.EnvironmentVariables.Remove("http_proxy")
+        Using lobjProcess As Process = Process.Start(lobjStart)
+            Dim lstrOutput As String = lobjProcess.StandardOutput.ReadToEnd()
+            lobjProcess.WaitForExit()
+            Return lstrOutput
+        End Using
+    End Function
+
+    ' The masters archive is fetched over HTTP from location + "/" + name and unpacked into the
+    ' program's folder; a location that does not answer reports a failed download.
+    <Fact>
+    Public Sub HTTPDownloadFetchesTheArchiveAndUnpacksItIntoTheProgramFolder()
+        Dim lstrApp As String = Path.Combine(Path.GetTempPath(), "downloads_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(lstrApp)
+        Dim lstrBin As String = Path.GetDirectoryName(GetType(Downloads.clsFTP).Assembly.Location)
+        For Each lstrFile As String In Directory.GetFiles(lstrBin, "*.dll")
+            File.Copy(lstrFile, Path.Combine(lstrApp, Path.GetFileName(lstrFile)))
+        Next
+        Dim lobjOptions As New CompilerParameters(New String() {"System.dll", Path.Combine(lstrApp, "Downloads.dll")}, Path.Combine(lstrApp, "Launcher.exe"))
+        lobjOptions.GenerateExecutable = True
+        Assert.Empty(New Microsoft.CSharp.CSharpCodeProvider().CompileAssemblyFromSource(lobjOptions, LAUNCHER).Errors)
+        File.WriteAllText(Path.Combine(lstrApp, "Launcher.exe.config"), "<configuration><appSettings><add key=""StartTrace"" value=""False"" /></appSettings></configuration>")
+
+        Dim lobjArchive As New MemoryStream()
+        Using lobjZip As New ZipOutputStream(lobjArchive)
+            lobjZip.PutNextEntry(New ZipEntry("Masters.db"))
+            Dim lbytData() As Byte = Text.Encoding.ASCII.GetBytes("masters")
+            lobjZip.Write(lbytData, 0, lbytData.Length)
+        End Using
+        Dim lbytArchive() As Byte = lobjArchive.ToArray()
+
+        Dim lintPort As Integer = FreePort()
+        Dim lobjListener As New HttpListener()
+        lobjListener.Prefixes.Add("http://127.0.0.1:" & lintPort & "/")
+        lobjListener.Start()
+        Dim lstrPath As String = Nothing
+        Dim lobjServer As New Thread(Sub()
+                                         Dim lobjContext As HttpListenerContext = lobjListener.GetContext()
+                                         lstrPath = lobjContext.Request.Url.AbsolutePath
+                                         lobjContext.Response.OutputStream.Write(lbytArchive, 0, lbytArchive.Length)
+                                         lobjContext.Response.Close()
+                                     End Sub)
+        lobjServer.Start()
+        Try
+            Assert.Equal("True;", RunLauncher(lstrApp, "Masters.zip", "http://127.0.0.1:" & lintPort & "/files"))
+            Assert.Equal("/files/Masters.zip", lstrPath)
+            Assert.Equal("masters", File.ReadAllText(Path.Combine(lstrApp, "Masters.db")))
+        Finally
+            lobjListener.Close()
+        End Try
+
+        Assert.Equal("False;", RunLauncher(lstrApp, "Screens.zip", "http://127.0.0.1:" & FreePort() & "/files"))
+        Directory.Delete(lstrApp, True)
+    End Sub
+
+End Class

@@ -50,32 +50,11 @@ Namespace DataForStocks
                                           Optional ByVal pblnIsOrderBook As Boolean = False, Optional ByVal pstrOrderNumber As String = "") As String
             If pstrParameters.Length <> pstrValues.Length Then Return "1|Parameter size mismatch|0"
 
-            Dim lobjHelper As New HTTPHelper()
-            lobjHelper.Method = "Post"
+            Dim lobjHelper As HTTPHelper = MyHTTPRequest.NewRequest(ConnectionParameters, pstrServlet, pstrParameters, pstrValues, _
+                                                                     pblnSecure OrElse Use_SecureConnection, SecureServletList)
             lobjHelper.TimeOut = HttpTimeOut
-            If Not String.IsNullOrEmpty(ConnectionParameters.PROXYSERVER) Then
-                lobjHelper.ProxyServer = ConnectionParameters.PROXYSERVER
-                lobjHelper.ProxyPort = ConnectionParameters.PROXYPORT
-                If Not String.IsNullOrEmpty(ConnectionParameters.PROXYUSER) Then
-                    lobjHelper.ProxyUserId = ConnectionParameters.PROXYUSER
-                    lobjHelper.ProxyUserPassword = ConnectionParameters.PROXYPASSWORD
-                End If
-            End If
-            If pblnSecure OrElse Use_SecureConnection OrElse (SecureServletList IsNot Nothing AndAlso SecureServletList.Contains(pstrServlet)) Then
-                lobjHelper.Protocol = "https://"
-            Else
-                lobjHelper.Protocol = "http://"
-            End If
-            lobjHelper.Server = ConnectionParameters.SERVER
-            lobjHelper.Servlet = pstrServlet
             lobjHelper.OrderNumberForCancel = pstrOrderNumber
             lobjHelper.isOrderBook = pblnIsOrderBook
-
-            pstrParameters(pstrParameters.Length - 1) = ConnectionParameters.ThickClientParameter
-            pstrValues(pstrValues.Length - 1) = ConnectionParameters.ThickClientValue
-            pstrParameters(pstrParameters.Length - 2) = ConnectionParameters.LoginKeyName
-            pstrValues(pstrValues.Length - 2) = If(ConnectionParameters.LoginKeyValue, "")
-            lobjHelper.setValues(pstrParameters, pstrValues)
 
             If pobjDelegate IsNot Nothing Then
                 If pblnIsOrderBook Then

@@ -509,8 +509,9 @@ namespace Constants
         public const String TABLE_NMCECONTRACTS = "TABLE_NMCECONTRACTS";
         public const String TABLE_NSECURRENCY_CONTRACTS = "TABLE_NSECURRENCY_CONTRACTS";
         public const String TABLE_ORDERS = "TABLE_ORDERS";
-        public const String TABLE_QUOTE_MASTER = "TABLE_QUOTE_MASTER";
-        public const String TABLE_QUOTE_TRANSACTION = "TABLE_QUOTE_TRANSACTION";
+        public const String TABLE_ORDER_TRADE_MESSAGES = "TABLE_ORDER_TRADE_MESSAGES";
+        public const String TABLE_QUOTE_MASTER = "qmt_quotemastertransaction";
+        public const String TABLE_QUOTE_TRANSACTION = "qmt_quotetransaction";
         public const String TABLE_SCREENS = "TABLE_SCREENS";
         public const String TABLE_SCREEN_FIELDS = "TABLE_SCREEN_FIELDS";
         public const String TABLE_SECURITY_BY_MINUTE = "TABLE_SECURITY_BY_MINUTE";

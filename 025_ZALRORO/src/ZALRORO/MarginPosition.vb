@@ -555,7 +555,7 @@ Public Class MarginPosition
                 '-------------------------------------------------------------------------------------------------------
 
                 If pstrMarginPositionStream.StartsWith(NO_MARGIN_POSITION_DOWNLOAD & COLUMNSEPARATOR) OrElse pstrMarginPositionStream.StartsWith(DELTA_MARGIN_POSITION_DOWNLOAD & COLUMNSEPARATOR) OrElse pstrMarginPositionStream.StartsWith(FULL_MARGIN_POSITION_DOWNLOAD & COLUMNSEPARATOR) OrElse pstrMarginPositionStream.StartsWith(FIRSTDELTAROWID & COLUMNSEPARATOR) Then
-                    intCount = pstrMarginPositionStream.IndexOf(RECORDSEPARATOR)
+                    intCount = pstrMarginPositionStream.IndexOf(General.RECORDSEPARATOR)
                     If intCount < 0 Then
                         pstrMarginPositionStream = String.Empty
                     Else

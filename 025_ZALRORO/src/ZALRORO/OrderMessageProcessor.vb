@@ -5,7 +5,7 @@ Imports InfoRecods
 Imports System.Text
 Imports Constants
 Imports Constants.Global_Variables
-Imports ScreensConstants
+Imports Utilities.ScreensConstants
 
 Namespace ZALRORO
 ''' <summary>

@@ -1,5 +1,6 @@
 #Region ".NET Imports"
 Imports System.Text
+Imports Utilities
 Imports Utilities.LocalDbUtilitySQL
 
 #End Region

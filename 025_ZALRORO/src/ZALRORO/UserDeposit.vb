@@ -309,7 +309,7 @@ Public Class UserDeposit
             ' no rows are written. A Nothing stream throws here and returns False before any
             ' transaction starts.
             If pstrUserDepositStream.StartsWith(CStr(NO_USER_DEPOSIT_DOWNLOAD) & COLUMNSEPARATOR) Or pstrUserDepositStream.StartsWith(CStr(DELTA_USER_DEPOSIT_DOWNLOAD) & COLUMNSEPARATOR) Or pstrUserDepositStream.StartsWith(CStr(FULL_USER_DEPOSIT_DOWNLOAD) & COLUMNSEPARATOR) Or pstrUserDepositStream.StartsWith(REQUEST_FUTURE_EXPIRY & COLUMNSEPARATOR) Then
-                mintIndex = pstrUserDepositStream.IndexOf(RECORDSEPARATOR)
+                mintIndex = pstrUserDepositStream.IndexOf(General.RECORDSEPARATOR)
                 If mintIndex < 0 Then
                     pstrUserDepositStream = NULL_STRING
                 Else

@@ -1,4 +1,5 @@
 Imports Finisar
+Imports Utilities
 Imports ZALRORO.Utilities
 Imports ZALRORO.RecordSplitter
 

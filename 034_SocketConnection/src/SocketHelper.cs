@@ -57,6 +57,38 @@ namespace SocketConnection
             mobjSocket = new Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp);
             mobjSocket.Connect(pstrServerIP, pintPort);
             mobjHeartBeatTimer.Elapsed += (sender, e) => { if (!string.IsNullOrEmpty(message)) send(message, false); };
+            Receive();
+        }
+
+        /// <summary>
+        /// Text that the server sends, raised as it is read (a message may come in several parts).
+        /// </summary>
+        public event Action<string> DataReceived;
+        private readonly byte[] mbytBuffer = new byte[4096];
+
+        private void Receive()
+        {
+            try { mobjSocket.BeginReceive(mbytBuffer, 0, mbytBuffer.Length, SocketFlags.None, Received, null); }
+            catch (Exception ex) { Infrastructure.Logger.WriteLog("Error in SocketHelper.Receive : " + ex.Message); }
+        }
+
+        private void Received(IAsyncResult ar)
+        {
+            int intLength;
+            try { intLength = mobjSocket.EndReceive(ar); }
+            catch (Exception) { return; }
+            if (intLength <= 0) return;
+            var handler = DataReceived;
+            if (handler != null) handler(Encoding.Default.GetString(mbytBuffer, 0, intLength));
+            Receive();
+        }
+
+        /// <summary>Closes the connection.</summary>
+        public void Close()
+        {
+            mobjHeartBeatTimer.Enabled = false;
+            try { mobjSocket.Shutdown(SocketShutdown.Both); } catch (Exception) { }
+            mobjSocket.Close();
         }
 
         /// <summary>

@@ -18,6 +18,8 @@ Namespace UtilitiesHelper
         Private mobjFields As MyContractFieldController
         Private mobjExpiryDates As MyExpiryDatesHash
         Private mobjSymbols As MySymbols
+        ''' <summary>The indices of the session (Indices) by their id, as the login fills them.</summary>
+        Public gobjIndicesById As Hashtable
 
         ''' <summary>The contract class of each exchange|market that has a contract table.</summary>
         Private Shared ReadOnly mobjClassNames As New Dictionary(Of String, String) From {

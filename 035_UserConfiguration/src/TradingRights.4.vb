@@ -3,6 +3,13 @@ Imports GUI
 Partial Public Class TradingRights
     Inherits cmpUserControl
 
+    ''' <summary>The window that hosts this page, whose caption and cursor the page uses.</summary>
+    Private ReadOnly Property frmTradingRights As Form
+        Get
+            Return FindForm()
+        End Get
+    End Property
+
 #Region " Command Button Event Handlers "
     ''' <summary>
     ''' Checks run in a fixed order, and the first failure shows its message and exits before

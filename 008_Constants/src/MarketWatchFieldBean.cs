@@ -8,6 +8,7 @@ namespace Constants
     /// </summary>
     public class MarketWatchFieldBean
     {
+        public static String MARKETWATCHFIELD = "MarketWatchField";
         public static String f_Id = "Id";
         public static String f_MwId = "MwId";
         /// <summary>

@@ -196,7 +196,66 @@ Friend Module LocalDbTexts
     Friend Const cFC_DROP_STRATEGY_FOR_USER As String = "AutoQuoteOrder.DropStrategyForUser: "
     Friend Const cFC_CHANGE_STRATEGY_STATUS As String = "AutoQuoteOrder.ChangeStrategyStatus: "
 
+    ' Local market watch tables and the import of the server's market watches.
+    Friend Const SELECT_ALL_FROM As String = "SELECT * FROM ", DELETE As String = "DELETE FROM MarketWatchField WHERE "
+    Friend Const WHERE As String = " WHERE ", NOTEQUALTO As String = " <> ", AND_OP As String = " AND ", ORDERBY As String = " ORDER BY "
+    Friend Const TRIPLEDOTS As String = "... ", ERROR_WHILE_EDITING As String = "Error while editing a market watch field: "
+
 End Module
+
+''' <summary>A screen field id with no stored position.</summary>
+Friend Enum PositionField
+    Position = 0
+End Enum
+
+''' <summary>The session as the market watch import reads it: login, request keys and the local database.</summary>
+Friend NotInheritable Class g
+    Friend Shared ReadOnly Property UserLoginId As String
+        Get
+            Return PGBL.LoginDetails.UserLoginId
+        End Get
+    End Property
+    Friend Shared ReadOnly Property LoginKeyName As String
+        Get
+            Return PGBL.ConnectionParameters.LoginKeyName
+        End Get
+    End Property
+    Friend Shared ReadOnly Property LoginKeyValue As String
+        Get
+            Return PGBL.ConnectionParameters.LoginKeyValue
+        End Get
+    End Property
+    Friend Shared ReadOnly Property ThickClientParameter As String
+        Get
+            Return PGBL.ConnectionParameters.ThickClientParameter
+        End Get
+    End Property
+    Friend Shared ReadOnly Property ThickClientValue As String
+        Get
+            Return PGBL.ConnectionParameters.ThickClientValue
+        End Get
+    End Property
+    Friend Shared ReadOnly Property l_sqlite As Finisar.SQLite.SQLiteConnection
+        Get
+            Return PGBL.SQLLiteUserScreenFieldsCon
+        End Get
+    End Property
+End Class
+
+''' <summary>Texts and request names of the market watch import.</summary>
+Friend NotInheritable Class CommonMessages
+    Friend Const NOTVALUE As String = "NA", ERROR_OCCURED As String = " (while importing a market watch)"
+    Friend Const MSG_HEADER As String = "Market Watch", SERVERMWTOLDBMWERROR As String = "Error while importing a market watch: "
+    Friend Shared ReadOnly GETMARKETWATCHFROMSERVER As String = Constants.MarketwatchConstants.URL_VIEW_MARKET_WATCH
+    Friend Shared ReadOnly MWTBLLOGINID As String = Constants.UserConstants.PARAMUSERLOGINID
+    Friend Shared ReadOnly MWTBLMARKETWATCHID As String = Constants.MarketwatchConstants.PARAMMARKETWATCHID
+End Class
+Friend NotInheritable Class ClsStrings
+    Friend Const [Nothing] As String = ""
+End Class
+Friend NotInheritable Class ClsConstants
+    Friend Const CONNECTION_EXCEPTION As String = "Error on the local database connection: "
+End Class
 
 ''' <summary>The session's shared helpers, handed in by the program through PoplulateGlobal.</summary>
 Friend NotInheritable Class PGBL

@@ -95,7 +95,8 @@ End Class
 ''' <summary>The current market price table that a margin position updates, and the last traded prices kept by scrip.</summary>
 Public Class CurrentMarketByPrice
     Public Structure structLTPValues
-        Public LTP As Double
+        Public LTP As Decimal
+        Public ClosePrice As Decimal
     End Structure
 
     Public Shared mobjLTPDataHash As New Hashtable

@@ -284,7 +284,7 @@ Public Class MarketWatchController
                             ' Stored selections are looked up by leg and screen field id, and win
                             ' over the defaults. Their display details are refreshed from the
                             ' current screen definition.
-                            objMarketWatchField = mobjMarketWatchSelectedFields.Item(LegNo, objScreenField.SFId)
+                            objMarketWatchField = mobjMarketWatchSelectedFields(LegNo, objScreenField.SFId)
                             If Not objMarketWatchField Is Nothing Then
                                 objMarketWatchField.Selected = True
                                 objMarketWatchField.Removeable = objScreenField.IsRemovable

@@ -4,7 +4,7 @@ namespace CommonFrontEnd.ViewModel.Institution
     using System.Collections.Generic;
     using System.Collections.ObjectModel;
     using System.Data;
-    using System.Data.SQLite;
+    using Finisar.SQLite;
     using System.IO;
     using System.Linq;
     using System.Text;
@@ -42,18 +42,6 @@ namespace CommonFrontEnd.ViewModel.Institution
                 쌔쌃 = value;
                 NotifyPropertyChanged("ViewSuccessCollection");
             }
-        }
-
-        /// <summary>
-        /// escapes a value for use inside a quoted sql literal
-        /// </summary>
-        /// <param name="value"></param>
-        /// <returns></returns>
-        private static string EscapeSql(string value)
-        {
-            // Single quotes are doubled so a value cannot close the quoted SQL literal it is
-            // placed in. A null input returns null and is concatenated as an empty string.
-            return value?.Replace("'", "''");
         }
 
         /// <summary>

@@ -42,7 +42,7 @@ Public Class Portfolio
         Try
             ' This sends whatever is in the instance parameter lists. Callers must clear or fill
             ' them first, or earlier parameters are sent again.
-            lstrData = mobjGetDataForStocks.GetDataFromServer(pstrURL, mstrParamNames, mstrParamValues, False, Nothing)
+            lstrData = mobjGetDataForStocks.GetDataFromServer(pstrURL, Array.ConvertAll(mstrParamNames.ToArray, Function(v) CStr(v)), Array.ConvertAll(mstrParamValues.ToArray, Function(v) CStr(v)), False, Nothing)
             lobjRecordHelper = New RecordSplitter.RecordHelper(lstrData)
             ' The first field of the first record is a status code. Any value above zero makes the
             ' reply an error, whose text is in the second field. Zero or negative passes, and a
@@ -66,7 +66,7 @@ Public Class Portfolio
             If pParamNamesList Is Nothing And pParamValuesList Is Nothing Then
                 lstrData = mobjGetDataForStocks.GetDataFromServer(pstrURL, Nothing, Nothing, False, Nothing)
             Else
-                lstrData = mobjGetDataForStocks.GetDataFromServer(pstrURL, pParamNamesList, pParamValuesList, False, Nothing)
+                lstrData = mobjGetDataForStocks.GetDataFromServer(pstrURL, Array.ConvertAll(pParamNamesList.ToArray, Function(v) CStr(v)), Array.ConvertAll(pParamValuesList.ToArray, Function(v) CStr(v)), False, Nothing)
             End If
 
             lobjRecordHelper = New RecordSplitter.RecordHelper(lstrData)

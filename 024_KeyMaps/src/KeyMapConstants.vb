@@ -60,5 +60,11 @@ Public Class KeyMapConstants
     Public Shared ReadOnly DayM2M As String = "DayM2M"
     Public Shared ReadOnly DayPL As String = "DayPL"
     Public Shared ReadOnly DayM2M_NSE As String = "DayM2M_NSE"
+    ''' <summary>Column names the lists are read by, and the kind of a modifying request.</summary>
+    Public Shared ReadOnly SERIES As String = "Series"
+    Public Shared ReadOnly INSTRUMENT_NAME As String = "Instrument Name"
+    Public Shared ReadOnly INSTRUMENT_TYPE As String = "Instrument Type"
+    Public Shared ReadOnly MODIFICATION As String = "Modification"
+    Public Shared ReadOnly EMPTY_STRING As String = ""
 
 End Class

@@ -1,12 +1,13 @@
 Imports System.Threading
 Imports HTTPRequestHelper
+Imports Utilities
 
 Namespace DataForStocks
 
     ''' <summary>
     ''' The one object through which the libraries ask the application server for data. It holds the
-    ''' program's connection parameters (its Utilities.UtilitiesHelper.UtilityConnParameters: SERVER,
-    ''' the proxy, the login key and the thick-client pair, UserId) and posts each request through
+    ''' program's connection parameters (SERVER, the proxy, the login key and the thick-client pair,
+    ''' UserId) and posts each request through
     ''' HTTPHelper, putting the login key and the thick-client pair in the last two slots of the
     ''' caller's arrays. A failed request returns "1|message|0".
     ''' </summary>
@@ -22,17 +23,16 @@ Namespace DataForStocks
 
         Private Shared mobjInstance As GetDataForStocks
 
-        ''' <summary>The program's connection parameters (UtilityConnParameters).</summary>
-        Public ConnectionParameters As Object
+        Public ConnectionParameters As UtilitiesHelper.UtilityConnParameters
         ''' <summary>The servlets always asked for over https.</summary>
-        Public SecureServletList As Object
+        Public SecureServletList As Hashtable
 
         Public Shared Function GetInstance() As GetDataForStocks
             If mobjInstance Is Nothing Then mobjInstance = New GetDataForStocks()
             Return mobjInstance
         End Function
 
-        Public Sub InitializeGetDataForStock(ByVal pobjConnectionParameters As Object, ByVal pobjSecureServlets As Object)
+        Public Sub InitializeGetDataForStock(ByVal pobjConnectionParameters As UtilitiesHelper.UtilityConnParameters, ByVal pobjSecureServlets As Hashtable)
             ConnectionParameters = pobjConnectionParameters
             SecureServletList = pobjSecureServlets
         End Sub
@@ -40,7 +40,7 @@ Namespace DataForStocks
         Public ReadOnly Property UserId() As Long
             Get
                 If ConnectionParameters Is Nothing Then Return 0
-                Return CLng(Val(ConnectionParameters.UserId))
+                Return ConnectionParameters.UserId
             End Get
         End Property
 
@@ -50,32 +50,11 @@ Namespace DataForStocks
                                           Optional ByVal pblnIsOrderBook As Boolean = False, Optional ByVal pstrOrderNumber As String = "") As String
             If pstrParameters.Length <> pstrValues.Length Then Return "1|Parameter size mismatch|0"
 
-            Dim lobjHelper As New HTTPHelper()
-            lobjHelper.Method = "Post"
+            Dim lobjHelper As HTTPHelper = MyHTTPRequest.NewRequest(ConnectionParameters, pstrServlet, pstrParameters, pstrValues, _
+                                                                     pblnSecure OrElse Use_SecureConnection, SecureServletList)
             lobjHelper.TimeOut = HttpTimeOut
-            If Not ConnectionParameters.PROXYSERVER Is Nothing AndAlso CStr(ConnectionParameters.PROXYSERVER) <> "" Then
-                lobjHelper.ProxyServer = ConnectionParameters.PROXYSERVER
-                lobjHelper.ProxyPort = ConnectionParameters.PROXYPORT
-                If Not ConnectionParameters.PROXYUSER Is Nothing AndAlso CStr(ConnectionParameters.PROXYUSER) <> "" Then
-                    lobjHelper.ProxyUserId = ConnectionParameters.PROXYUSER
-                    lobjHelper.ProxyUserPassword = ConnectionParameters.PROXYPASSWORD
-                End If
-            End If
-            If pblnSecure OrElse Use_SecureConnection OrElse (SecureServletList IsNot Nothing AndAlso SecureServletList.Contains(pstrServlet)) Then
-                lobjHelper.Protocol = "https://"
-            Else
-                lobjHelper.Protocol = "http://"
-            End If
-            lobjHelper.Server = ConnectionParameters.SERVER
-            lobjHelper.Servlet = pstrServlet
             lobjHelper.OrderNumberForCancel = pstrOrderNumber
             lobjHelper.isOrderBook = pblnIsOrderBook
-
-            pstrParameters(pstrParameters.Length - 1) = ConnectionParameters.ThickClientParameter
-            pstrValues(pstrValues.Length - 1) = ConnectionParameters.ThickClientValue
-            pstrParameters(pstrParameters.Length - 2) = ConnectionParameters.LoginKeyName
-            pstrValues(pstrValues.Length - 2) = If(ConnectionParameters.LoginKeyValue, "")
-            lobjHelper.setValues(pstrParameters, pstrValues)
 
             If pobjDelegate IsNot Nothing Then
                 If pblnIsOrderBook Then

@@ -1,3 +1,6 @@
+using System.Runtime.InteropServices;
+using System.Text;
+
 namespace CommonFrontEnd.Common
 {
     /// <summary>
@@ -5,5 +8,10 @@ namespace CommonFrontEnd.Common
     /// </summary>
     public class TitleBarHelperClass : System.Windows.Window
     {
+        [DllImport("kernel32", CharSet = CharSet.Unicode)]
+        public static extern int GetPrivateProfileString(string section, string key, string defaultValue, StringBuilder value, int size, string filePath);
+
+        [DllImport("kernel32", CharSet = CharSet.Unicode)]
+        public static extern long WritePrivateProfileString(string section, string key, string value, string filePath);
     }
 }

@@ -115,7 +115,11 @@ namespace Constants
 		public static string SCREEN_LIST_USER_EXCHANGENEWS_MESSAGE = "ListUserExchangeNewsMessageScreen";
 		public static string SCREEN_LIST_USER_ALL_MESSAGE = "ListUserAllMessageScreen";
 		public static string SCREEN_LIST_USER_EXCHANGE_MESSAGE = "ListUserExchangeMessageScreen";
-		public static string SCREEN_ARBITRAGE_MARKET_WATCH = "ArbitrageMarketWatch";
+		/// <summary>
+		/// The two screens of the local market watches are opened by the id of their row in the
+		/// screens database (the callers convert these to Integer), beside the market watch's 61.
+		/// </summary>
+		public static string SCREEN_ARBITRAGE_MARKET_WATCH = "62";
 		public static string SCREEN_ORDER_TRADE_SUMMARY = "OrderTradeSummary";
 		public static string SCREEN_LIST_DEALERCERTIFICATE = "ListDealerCertificateScreen";
 		public static string SCREEN_LIST_TOPGAINERS = "ListTopGainersScreen";
@@ -124,7 +128,7 @@ namespace Constants
 		public static string SCREEN_LIST_MOSTACTIVEBYVOLUME = "ListMostActiveByVolumeScreen";
 		public static string SCREEN_LIST_MARKETMOVEMENT = "ListMarketMovementScreen";
 		public static string SCREEN_LIST_INDEXMOVEMENT = "ListIndexMovementScreen";
-		public static string SCREEN_LIST_FORMULA = "ListFormulaScreen";
+		public static string SCREEN_LIST_FORMULA = "63";
 		public static string SCREEN_USER_STOCKS = "UserStocks";
 		/// <summary>
 		/// These four names are the same strings as the URL names in RmsConstants.

@@ -133,7 +133,7 @@ Public Class frmChartsExe
     End Sub
 
     Private Sub btnDownload_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnDownload.Click
-        ShowDownloadForm()
+        Call New frmDownLoadData().Show(Me)
     End Sub
 
     Private Sub frmChartsExe_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing

@@ -107,6 +107,11 @@ Namespace UtilitiesHelper
 
 #Region "Look-ups on the contract tables"
 
+        ''' <summary>The table and column names of an exchange and market's contracts.</summary>
+        Public Function MyContractFieldNameColl(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer) As MyContractFieldName
+            Return Fields(pintExchangeId, pintMarketId)
+        End Function
+
         Private Function Fields(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer) As MyContractFieldName
             If mobjFields Is Nothing Then InitializeCollections()
             Return mobjFields.GetMyContractFieldNames(pintExchangeId, pintMarketId)

@@ -1,3 +1,6 @@
+using System;
+using System.Collections.Generic;
+
 namespace BroadcastReceiver
 {
     /// <summary>
@@ -56,6 +59,55 @@ namespace BroadcastReceiver
         public double borrowRate;
         public double lendAmt;
         public double lendRate;
+
+        // The front end's view of the same row (026 copies the broadcast fields into these for
+        // its screens and member queries). Rates stay in paise.
+        public int ScriptCode_ZalvitroToken_NseToken;
+        public string ScripID;
+        public string Segment_Market;
+        public string Exchange;
+        public int lastTradeRateL;
+        public long lastTradeQtyL;
+        public int openRateL;
+        public int closeRateL;
+        public int highRateL;
+        public int lowRateL;
+        public int PrevcloseRateL;
+        public int wtAvgRateL;
+        public long totBuyQtyL;
+        public long totSellQtyL;
+        public double TrdVolume;
+        public double TrdValue;
+        public int LowerCtLmt;
+        public int UprCtLmt;
+        public int NoOfTrades;
+        public int IndicateEqPrice;
+        public long IndicateEqQty;
+        public short MarketType;
+        public short SessionNo;
+        public int Multiplier;
+        public int Boardlot;
+        public double ChangeVal;
+        public double BuyRateL;
+        public double BuyQtyL;
+        public double NoOfBidBuyL;
+        public double FillerBuyL;
+        public double SellRateL;
+        public double SellQtyL;
+        public double NoOfBidSellL;
+        public double FillerSellL;
+        public List<CommonFrontEnd.Model.BestFive> listBestFive = new List<CommonFrontEnd.Model.BestFive>();
+        public string LastTradeTime;
+        /// <summary>Time (HH:mm:ss) the last broadcast for the scrip was stored; "00:00:00" until one comes.</summary>
+        public string LastUpdTime = "00:00:00";
+        /// <summary>Set once a broadcast has filled the row, so a cached row counts as a quote.</summary>
+        public bool HasBroadcastCome;
+        public string FiftyTwoHigh;
+        public string FiftyTwoLow;
+        public DateTime FiftyTwoHighDate;
+        public DateTime FiftyTwoLowDate;
+        public string pqfactor;
+        public string slbYeild;
     }
 
     /// <summary>

@@ -4,22 +4,6 @@ using System.Collections.Generic;
 namespace CommonFrontEnd.Model
 {
     /// <summary>
-    /// Best-five quote row for one script. The buy and sell sides mirror each other field for
-    /// field, so change them in pairs.
-    /// </summary>
-    public class BestFive
-    {
-        public double BuyRateL;
-        public double BuyQtyL;
-        public int ScriptCode;
-        public double NoOfBidBuyL;
-        public double FillerBuyL;
-        public double SellRateL;
-        public double SellQtyL;
-        public double NoOfBidSellL;
-        public double FillerSellL;
-    }
-    /// <summary>
     /// Auction details. NoOfRecs_s is a separate field from the list, so nothing here keeps it
     /// equal to DetBestCutOffRates_sa.Count.
     /// </summary>

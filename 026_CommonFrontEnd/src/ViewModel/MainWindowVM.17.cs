@@ -29,7 +29,6 @@ using Microsoft.Win32;
 using System.Text;
 using System.Windows.Threading;
 using System.Windows.Shell;
-using GongSolutions.Wpf.DragDrop;
 using System.Collections.Generic;
 using Utilities;
 using System.Net.Http;

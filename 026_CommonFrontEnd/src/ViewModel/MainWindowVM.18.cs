@@ -34,7 +34,6 @@ using KeyMaps.BlockData;
 using KeyMaps;
 using System.Collections.ObjectModel;
 using System.ComponentModel;
-using BroadcastHelper.Manager;
 using System.Windows.Controls;
 using System.Windows.Input;
 using MultiLegMW.View.OpeningMarketWatch;

@@ -13,7 +13,6 @@ using CommonFrontEnd.ViewModel.Settings;
 using System.Windows.Threading;
 using KeyMaps;
 using CommonFrontEnd.Model.Institution;
-using GongSolutions.Wpf.DragDrop;
 using CommonFrontEnd.ViewModel.Institution;
 using CommonFrontEnd.View.Institution;
 using System.Speech.Synthesis;

@@ -17,7 +17,6 @@ using CommonFrontEnd.SharedMemories;
 using System.Windows.Media;
 using System.Security;
 using System.Text;
-using GongSolutions.Wpf.DragDrop.Utilities;
 using System.Xml.Serialization;
 using Utilities;
 using System.Speech.Synthesis;

@@ -334,7 +334,7 @@ namespace 슥
                 // split ID is not in InstructionMemory.
                 if (chkSplitOrder)
                 {
-                    BroadcastReceiver.ScripDetails objScripDetails = (BroadcastMasterMemory.objScripDetailsConDict.Where(p => p.Value.scripCode == doscode).Select(q => q.Value)).FirstOrDefault() ?? new BroadcastReceiver.ScripDetails();
+                    BroadcastReceiver.ScripDetails objScripDetails = (BroadcastMasterMemory.objScripDetailsConDict.Where(p => p.Value.ScripCode_l == doscode).Select(q => q.Value)).FirstOrDefault() ?? new BroadcastReceiver.ScripDetails();
                     BroadcastReceiver.ScripDetails obj = CommonFrontEnd.ViewModel.MainWindowVM.UpdateScripDataFromMemory(objScripDetails);
                     double primBuy = 0;
                     double primSell = 0;

@@ -17,7 +17,6 @@ using CommonFrontEnd.SharedMemories;
 using System.Net.NetworkInformation;
 using System.Windows.Threading;
 using System.Windows.Input;
-using CommonDialog.ViewModel;
 
 namespace CommonFrontEnd.Processor.Order
 {

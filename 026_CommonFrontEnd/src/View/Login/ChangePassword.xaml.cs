@@ -1,8 +1,6 @@
 using System.Windows;
 using System.Windows.Controls;
 using System.Windows.Input;
-using GongSolutions.Wpf.DragDrop;
-using GongSolutions.Wpf.DragDrop.Utilities;
 using BroadcastHelper;
 using KeyMaps.WPF.Common.Actions;
 using KeyMaps.WPF.Common.Keyboard;

@@ -4,8 +4,6 @@ namespace CommonFrontEnd.View.Login
 {
     using System.Windows.Controls;
     using System.Windows.Input;
-    using GongSolutions.Wpf.DragDrop;
-    using GongSolutions.Wpf.DragDrop.Utilities;
     using BroadcastHelper;
     using KeyMaps.WPF.Common.Actions;
     using KeyMaps.WPF.Common.Keyboard;

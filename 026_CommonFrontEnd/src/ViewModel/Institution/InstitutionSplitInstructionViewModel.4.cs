@@ -8,7 +8,6 @@ using CommonFrontEnd.Common;
 using static CommonFrontEnd.Common.Enumerations.Order;
 using CommonFrontEnd.Model.Institution;
 using CommonFrontEnd.View.Institution;
-using RecordSplitter.Encode.BroadCast;
 using SocketConnection;
 using Utilities;
 using SpeechSynthesizer = System.Speech.Synthesis.SpeechSynthesizer;

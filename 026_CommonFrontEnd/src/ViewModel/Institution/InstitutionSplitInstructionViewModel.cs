@@ -1148,7 +1148,7 @@ namespace CommonFrontEnd.ViewModel.Institution
 
                 // When no broadcast entry exists for the scrip, an empty ScripDetails is used
                 // instead of null, so the memory update below still gets an object.
-                var ScripData = BroadcastMaster.BroadcastMasterMemory.objScripDetailsConDict.Where(c => c.Value.ScripCode == Convert.ToInt32(scripCodefromScripId)).Select(s => s.Value).FirstOrDefault() ?? new BroadcastReceiver.ScripDetails();
+                var ScripData = BroadcastMaster.BroadcastMasterMemory.objScripDetailsConDict.Where(c => c.Value.ScripCode_l == Convert.ToInt32(scripCodefromScripId)).Select(s => s.Value).FirstOrDefault() ?? new BroadcastReceiver.ScripDetails();
                 BroadcastReceiver.ScripDetails scripDetails = new BroadcastReceiver.ScripDetails();
                 scripDetails = MainWindowVM.UpdateScripDataFromMemory(ScripData);
                 if (scripDetails != null)

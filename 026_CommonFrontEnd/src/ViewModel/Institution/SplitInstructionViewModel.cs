@@ -9,7 +9,6 @@ using static CommonFrontEnd.Common.Enumerations.Order;
 using CommonFrontEnd.Controller;
 using CommonFrontEnd.SharedMemories;
 using Utilities;
-using GongSolutions.Wpf.DragDrop;
 namespace CommonFrontEnd.ViewModel.Institution
 {
     public partial class InstitutionSplitInstructionViewModel : BaseViewModel

@@ -27,8 +27,6 @@ using System.Windows.Documents;
 using System.Windows.Media;
 using System.Windows.Threading;
 using Renci.SshNet;
-using GongSolutions.Wpf.DragDrop;
-using GongSolutions.Wpf.DragDrop.Utilities;
 using CommonFrontEnd.View.Order;
 using RecordSplitter;
 using CommonFrontEnd.ViewModel.Touchline;

@@ -1,7 +1,6 @@
 using CommonFrontEnd.Common;
 using CommonFrontEnd.Model;
 using CommonFrontEnd.SharedMemories;
-using GongSolutions.Wpf.DragDrop;
 using System;
 using System.ComponentModel;
 using System.IO;

@@ -21,7 +21,6 @@ using CommonFrontEnd.Processor.BOW;
 using System.Windows.Automation;
 using CommonFrontEnd.View.Order;
 using CommonFrontEnd.ViewModel;
-using CommonDialog.View.Windows;
 
 #endregion NameSpaces
 

@@ -18,6 +18,8 @@ Namespace UtilitiesHelper
         Private mobjFields As MyContractFieldController
         Private mobjExpiryDates As MyExpiryDatesHash
         Private mobjSymbols As MySymbols
+        ''' <summary>The indices of the session (Indices) by their id, as the login fills them.</summary>
+        Public gobjIndicesById As Hashtable
 
         ''' <summary>The contract class of each exchange|market that has a contract table.</summary>
         Private Shared ReadOnly mobjClassNames As New Dictionary(Of String, String) From {
@@ -168,7 +170,7 @@ Namespace UtilitiesHelper
         End Function
 
         ''' <summary>Makes the contract object of a row with the exchange's contract class.</summary>
-        Private Function MakeScript(ByVal pobjRow As DataRow, ByVal pobjFields As MyContractFieldName, _
+        Friend Function MakeScript(ByVal pobjRow As DataRow, ByVal pobjFields As MyContractFieldName, _
                                     ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer) As IScript
             Dim lstrClass As String = Nothing
             If Not mobjClassNames.TryGetValue(pintExchangeId & "|" & pintMarketId, lstrClass) Then Return Nothing

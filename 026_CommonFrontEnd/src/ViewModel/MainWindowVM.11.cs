@@ -22,8 +22,6 @@ using CommonFrontEnd.ViewModel.Auction;
 using CommonFrontEnd.Model.Auction;
 using CommonFrontEnd.ViewModel.Institution;
 using System.Windows.Forms;
-using MultiLegMW.ViewModel;
-using MultiLegMW.Model;
 
 namespace CommonFrontEnd.ViewModel
 {

@@ -9,7 +9,6 @@ using CommonFrontEnd.Model.Order;
 using CommonFrontEnd.Model.Trade;
 using CommonFrontEnd.Processor.BOW;
 using CommonFrontEnd.View;
-using MultiLegMW.Service;
 using System;
 using System.Collections.ObjectModel;
 using System.ComponentModel;

@@ -5,8 +5,6 @@ using static CommonFrontEnd.Common.Enumerations.Order;
 using CommonFrontEnd.Model;
 using CommonFrontEnd.SharedMemories;
 using CommonFrontEnd.ViewModel;
-using MultiLegMW.ViewModels;
-using MultiLegMW.Views;
 using System;
 using System.Linq;
 using System.Windows;

@@ -2,8 +2,6 @@ using System.Windows;
 using System.Windows.Controls;
 using System.Windows.Input;
 using BroadcastHelper;
-using KeyMaps.WPF.Common.Actions;
-using KeyMaps.WPF.Common.Keyboard;
 using CommonFrontEnd.Processor;
 using CommonFrontEnd.Processor.INST;
 using Utilities;

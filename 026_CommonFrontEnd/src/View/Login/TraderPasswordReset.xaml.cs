@@ -5,8 +5,6 @@ namespace CommonFrontEnd.View.Login
     using System.Windows.Controls;
     using System.Windows.Input;
     using BroadcastHelper;
-    using KeyMaps.WPF.Common.Actions;
-    using KeyMaps.WPF.Common.Keyboard;
     using CommonFrontEnd.Processor;
     using CommonFrontEnd.Processor.INST;
     using Utilities;

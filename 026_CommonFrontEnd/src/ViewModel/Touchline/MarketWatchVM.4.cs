@@ -13,7 +13,6 @@ using Utilities;
 using Models = CommonFrontEnd.Model;
 using MultiLegMW;
 using BroadcastHelper;
-using static MultiLegMW.Expr;
 using System.Windows.Threading;
 using Image = System.Windows.Controls.Image;
 

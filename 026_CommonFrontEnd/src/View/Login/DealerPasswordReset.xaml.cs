@@ -4,11 +4,7 @@ namespace CommonFrontEnd.View.Login
 {
     using System.Windows.Controls;
     using System.Windows.Input;
-    using GongSolutions.Wpf.DragDrop;
-    using GongSolutions.Wpf.DragDrop.Utilities;
     using BroadcastHelper;
-    using KeyMaps.WPF.Common.Actions;
-    using KeyMaps.WPF.Common.Keyboard;
     using CommonFrontEnd.Processor;
     using CommonFrontEnd.Processor.INST;
     using Utilities;

@@ -45,8 +45,9 @@ for dll in sorted(glob.glob('tests/*.Tests/bin/Debug/net48/*.Tests.dll')):
             current = m.get('testName')
         if kind == 'testFailed':
             print('  [FAIL] %s\n    %s' % (current, ' '.join(m.get('messages') or [])[:2000]))
-            for st in m.get('stackTraces') or []:
-                print('    ' + (st or '')[:2000].replace('\n', '\n    '))
+            st = m.get('stackTraces') or ''
+            st = '\n'.join(st) if isinstance(st, list) else st
+            print('    ' + st[:3000].replace('\n', '\n    '))
     lost = ev['testStarting'] - ev['testPassed'] - ev['testFailed'] - ev['testSkipped']
     f = ev['testFailed'] + lost + (1 if ev['testStarting'] == 0 else 0)
     print('   %s: %d passed, %d failed%s' % (name, ev['testPassed'], f, ' (%d never reported)' % lost if lost else ''), flush=True)

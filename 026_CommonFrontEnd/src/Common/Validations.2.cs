@@ -6,6 +6,7 @@ using CommonFrontEnd.Global;
 using CommonFrontEnd.Model.Order;
 using CommonFrontEnd.SharedMemories;
 using CommonFrontEnd.ViewModel.Profiling;
+using static CommonFrontEnd.Common.Enumerations.Order;
 
 namespace CommonFrontEnd.Common
 {

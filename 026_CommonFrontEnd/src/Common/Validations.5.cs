@@ -4,6 +4,7 @@ using System.Linq;
 using System.Windows;
 
 using CommonFrontEnd.ViewModel;
+using static CommonFrontEnd.Common.Enumerations;
 
 namespace CommonFrontEnd.Common
 {

@@ -10,6 +10,7 @@ using System.Windows;
 using System.Windows.Controls;
 using static CommonFrontEnd.SharedMemories.Limit;
 using static CommonFrontEnd.SharedMemories.MasterSharedMemory;
+using static CommonFrontEnd.Common.Enumerations.Order;
 
 namespace CommonFrontEnd.Common
 {

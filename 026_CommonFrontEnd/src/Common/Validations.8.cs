@@ -10,6 +10,7 @@ using System.Linq;
 using CommonFrontEnd.View.Order;
 using CommonFrontEnd.ViewModel.Profiling;
 using System.Collections.Generic;
+using static CommonFrontEnd.Common.Enumerations.Order;
 
 namespace CommonFrontEnd.Common
 {

@@ -10,6 +10,7 @@ using CommonFrontEnd.ViewModel;
 using CommonFrontEnd.View.Order;
 namespace MarketWatch
 {
+    using Resources = CommonFrontEnd.Resources;
     /// <summary>
     /// View model for the messages dialog; FileText is filled once in the constructor and is never
     /// reloaded afterwards.

@@ -13,6 +13,7 @@ using Microsoft.Win32;
 using RecordSplitter;
 using System.IO;
 using CommonFrontEnd.Model;
+using CommonFrontEnd.ViewModel.UserControlVM;
 
 
 namespace CommonFrontEnd.ViewModel

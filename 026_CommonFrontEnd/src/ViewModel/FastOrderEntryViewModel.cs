@@ -19,6 +19,7 @@ using CommonFrontEnd.View.Order;
 
 namespace CommonFrontEnd.ViewModel
 {
+    using Limit = CommonFrontEnd.SharedMemories.Limit;
     class FastOrderEntryViewModel : BaseViewModel
     {
         private static FastOrderEntryViewModel _fastOrderEntryViewModel;

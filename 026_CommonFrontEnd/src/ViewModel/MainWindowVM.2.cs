@@ -19,7 +19,6 @@ using CommonFrontEnd.View.Institution;
 using System.Speech.Synthesis;
 using System.Windows.Interop;
 using CommonFrontEnd.ViewModel.Trade;
-using CommonFrontEnd.Constants;
 using CommonFrontEnd.View.Trade;
 using BroadcastHelper;
 using System.ComponentModel;

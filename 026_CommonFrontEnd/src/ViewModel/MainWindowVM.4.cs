@@ -21,6 +21,7 @@ using CommonFrontEnd.View.Profiling;
 using CommonFrontEnd.SharedMemories;
 
 using HTTPRequestHelper;
+using static CommonFrontEnd.Common.Enumerations;
 
 
 namespace CommonFrontEnd.ViewModel

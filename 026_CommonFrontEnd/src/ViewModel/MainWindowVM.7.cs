@@ -236,7 +236,7 @@ namespace CommonFrontEnd.ViewModel
             {
                 // The role is compared case-insensitively. A null role gives null and never
                 // matches.
-                if (GlobalUserProperties.GETInstance.Role?.ToLower() == Enumerations.UserType.Admin.ToString().ToLower())
+                if (GlobalUserProperties.GETInstance.Role?.ToLower() == CommonFrontEnd.Model.Institution.UserType.Admin.ToString().ToLower())
                 {
                     // Nothing happens unless the connection value equals the name of Connection.L.
                     if (GlobalUserProperties.LeasedLineORInternet == Enumerations.Connection.L.ToString())
@@ -584,7 +584,7 @@ namespace CommonFrontEnd.ViewModel
         {
             if (GlobalUserProperties.GETInstance.IsLoggedIN)
             {
-                if (GlobalUserProperties.GETInstance.Role?.ToLower() == Enumerations.UserType.Trader.ToString().ToLower())
+                if (GlobalUserProperties.GETInstance.Role?.ToLower() == CommonFrontEnd.Model.Institution.UserType.Trader.ToString().ToLower())
                 {
                     BatchOrder _BatchOrderWindow = Application.Current.Windows.OfType<BatchOrder>().FirstOrDefault();
 

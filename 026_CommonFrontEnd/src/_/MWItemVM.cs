@@ -15,6 +15,7 @@ using Common = CommonFrontEnd.Common;
 
 namespace 슥
 {
+    using Constants = CommonFrontEnd.Constants;
     partial class 쌊 : BaseViewModel
     {
         /// <summary>

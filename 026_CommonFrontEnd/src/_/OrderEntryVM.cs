@@ -1,5 +1,6 @@
 namespace 슥
 {
+    using Properties = CommonFrontEnd.Properties;
     using System;
     using System.Collections.Concurrent;
     using System.Collections.Generic;

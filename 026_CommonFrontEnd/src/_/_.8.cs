@@ -14,9 +14,11 @@ using Utilities;
 using CommonFrontEnd.View.Order;
 using System.Speech.Synthesis;
 using System.Data;
+using static CommonFrontEnd.Common.Enumerations.Order;
 
 namespace 슥
 {
+    using Resources = CommonFrontEnd.Resources;
     internal partial class 쌊 : CommonFrontEnd.ViewModel.BaseViewModel
     {
         /// <summary>

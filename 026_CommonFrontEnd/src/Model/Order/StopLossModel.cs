@@ -1,5 +1,4 @@
 using System;
-using CommonFrontEnd.Constants;
 
 namespace CommonFrontEnd.Model.Order
 {

@@ -1,5 +1,6 @@
 namespace CommonFrontEnd.Processor.Order
 {
+    using Constants = CommonFrontEnd.Constants;
     using BOWOrderRequest = BroadcastReceiver.BOWOrderRequest;
     using System;
     using System.Linq;

@@ -21,6 +21,7 @@ using CommonDialog.ViewModel;
 
 namespace CommonFrontEnd.Processor.Order
 {
+    using Limit = CommonFrontEnd.SharedMemories.Limit;
     /// <summary>
     /// Normal Order Donwload Processor
     /// </summary>

@@ -19,6 +19,7 @@ using BroadcastMaster;
 
 namespace CommonFrontEnd.Processor.Order
 {
+    using Limit = CommonFrontEnd.SharedMemories.Limit;
    /// <summary>
    /// Handles return stop-loss downloads directly and stop-loss downloads on behalf of
    /// OrderStopLossPersonalDownload, selecting the behaviour by token.

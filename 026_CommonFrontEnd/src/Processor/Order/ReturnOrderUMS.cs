@@ -10,6 +10,7 @@ using CommonFrontEnd.View;
 using CommonFrontEnd.ViewModel;
 namespace CommonFrontEnd.Processor.Order
 {
+    using Limit = CommonFrontEnd.SharedMemories.Limit;
     /// <summary>
     /// Handles a batch of returned orders: each one found in MemoryManager.OrderDictionary gets a
     /// reason, a filter type, a cancel time and a new status, and is then reported to listeners,

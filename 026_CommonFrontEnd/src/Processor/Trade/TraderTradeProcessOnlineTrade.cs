@@ -8,6 +8,7 @@ using System.Windows;
 
 namespace CommonFrontEnd.Processor.Trade
 {
+    using Limit = CommonFrontEnd.SharedMemories.Limit;
     /// <summary>
     /// Handles one live trade confirmation: checks limits, counts the trade once, updates the order
     /// and any institutional instruction, then sends the confirmation notice.

@@ -22,6 +22,7 @@ using SubscribeList;
 
 namespace CommonFrontEnd.ViewModel.Institution
 {
+    using AccessRights = CommonFrontEnd.Model.Institution.AccessRights;
     public class InstitutionParentInstructionViewModel : BaseViewModel
     {
         #region <Variable Declaration

@@ -36,6 +36,7 @@ using CommonFrontEnd.Common;
 
 
 using CommonFrontEnd.SharedMemories;
+using static CommonFrontEnd.Common.Enumerations;
 
 
 namespace CommonFrontEnd.ViewModel.Institution

@@ -1,9 +1,15 @@
 namespace CommonFrontEnd.ViewModel.Institution
 {
     /// <summary>
-    /// Columns the instruction report can be grouped by.
+    /// The ParentSplitGroupingColumns values that InstructionReportViewModel uses.
     /// </summary>
     public enum ParentSplitGroupingColumns
     {
+        ScripID,
+        BuyOrSell,
+        Scheme,
+        MemberName,
+        OnBehalfDealer,
+        NewInstructionStatusDescription
     }
 }

@@ -9,6 +9,7 @@ using CommonFrontEnd.SharedMemories;
 using System.Windows;
 using CommonFrontEnd.View.Order;
 using CommonFrontEnd.Processor.Order;
+using static CommonFrontEnd.Common.Enumerations.Order;
 
 namespace CommonFrontEnd.ViewModel.Order
 {

@@ -1,5 +1,6 @@
 namespace CommonFrontEnd.ViewModel.Order
 {
+    using Constants = CommonFrontEnd.Constants;
     using System;
     using System.Collections.Generic;
     using System.Collections.ObjectModel;

@@ -1,5 +1,7 @@
 namespace CommonFrontEnd.ViewModel.Touchline
 {
+    using Common = global::CommonFrontEnd.Common;
+    using Constants = global::CommonFrontEnd.Constants;
     using global::CommonFrontEnd.Model.Order;
     using global::CommonFrontEnd.Model;
     using static global::CommonFrontEnd.Common.Enumerations;

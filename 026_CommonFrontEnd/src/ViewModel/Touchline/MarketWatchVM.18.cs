@@ -20,7 +20,6 @@ using System.Reflection;
 using SubscribeList;
 using BroadcastHelper;
 using System.Windows.Controls;
-using CommonFrontEnd.Constants;
 
 namespace CommonFrontEnd.ViewModel.Touchline
 {

@@ -1,6 +1,5 @@
 using ScripDetails = BroadcastReceiver.ScripDetails;
 using CommonFrontEnd.View.Touchline;
-using CommonFrontEnd.Constants;
 using Infrastructure;
 using CommonFrontEnd.Model;
 using KeyMaps;

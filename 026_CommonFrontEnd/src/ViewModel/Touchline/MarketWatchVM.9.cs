@@ -447,7 +447,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
                             FileType = MarketWatchModel.FileType.PreDefine.ToString();
 
                             #region Predefined Tab
-                            if (CurrentTabSlected == CommonFrontEnd.Resources.Resources.GlobalIndices)
+                            if (CurrentTabSlected == CommonFrontEnd.Resources.GlobalIndices)
                             {
                                 int scripCode = 0;
                                 if (MasterSharedMemory.objMastertxtDictBaseZALVITRO != null && MasterSharedMemory.objMastertxtDictBaseZALVITRO.Count > 0)
@@ -484,7 +484,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
                                 }
 
                             }
-                            else if (CurrentTabSlected == CommonFrontEnd.Resources.Resources.ZalvitroAuction)
+                            else if (CurrentTabSlected == CommonFrontEnd.Resources.ZalvitroAuction)
                             {
                                 int scripCode = 0;
                                 if (MasterSharedMemory.objMastertxtDictBaseZALVITRO != null && MasterSharedMemory.objMastertxtDictBaseZALVITRO.Count > 0)
@@ -519,7 +519,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
 
 
                             }
-                            else if (CurrentTabSlected == CommonFrontEnd.Resources.Resources.ZalvitroNonCs)
+                            else if (CurrentTabSlected == CommonFrontEnd.Resources.ZalvitroNonCs)
                             {
                                 int scripCode = 0;
 
@@ -551,7 +551,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
                                     }
                                 }
                             }
-                            else if (CurrentTabSlected == CommonFrontEnd.Resources.Resources.ZalvitroNonCsA)
+                            else if (CurrentTabSlected == CommonFrontEnd.Resources.ZalvitroNonCsA)
                             {
                                 int scripCode = 0;
 

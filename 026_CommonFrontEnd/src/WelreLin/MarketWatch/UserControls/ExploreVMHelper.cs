@@ -8,6 +8,7 @@ using System.Linq;
 
 namespace WelreLin.MarketWatch.UserControls
 {
+    using Constants = CommonFrontEnd.Constants;
     partial class ExploreVMHelper : CommonFrontEnd.ViewModel.BaseViewModel
     {
         public void SetSelectedScripCode(long selScripCode)

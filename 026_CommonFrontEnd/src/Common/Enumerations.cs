@@ -17,7 +17,7 @@ namespace CommonFrontEnd.Common
         public const string csv = ".csv";
         public const string ExcelFiles = "ExcelFiles";
         public const string ParentQuantity = "ParentQuantity";
-        public const string delimiter = "|";
+        public const string delimiter = ",";
         public const string ParentTradedQuantity = "ParentTradedQuantity";
         public const string SchemeName = "SchemeName";
         public const string ScripName = "ScripName";

@@ -910,8 +910,8 @@ namespace CommonFrontEnd.Common
         public const string PrfleMsgNoDef = "Prfle no def";
         public const string FltColBrackEnd = "Flt col brack end";
         public const string FltColBrackStt = "Flt col brack stt";
-        public const string Separator = "|";
-        public const string Separator1 = "Separator1";
+        public const string Separator = "','";
+        public const string Separator1 = "')";
         public const string PrfleMessage = "Prfle";
         public const string CommonFileLocation = "CommonFileLocation";
         public const string ExportExcelFileExtn = "Export excel file extn";

@@ -170,7 +170,7 @@ namespace CommonFrontEnd.Common
         public const string StrikePriceFormat = "Strike price format {0}";
         public const string StrikePriceFormat2 = "Strike price format 2 {0}";
         // PersonalDownloadProgressVM
-        public const string ROLE_ADMIN = "role_admin";
+        public const string ROLE_ADMIN = "admin";
         // PersonalDownloadSettingVM
         public const string CSVFileExtension = "CSVFileExtension";
         public const string PipeFilesFilter = "PipeFilesFilter";

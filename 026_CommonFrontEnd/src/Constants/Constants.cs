@@ -346,8 +346,8 @@ namespace CommonFrontEnd
         public const string DASH = "-";
         public const string ColorGreen = "ColorGreen";
         public const string ColorBlue = "ColorBlue";
-        public const string TrueString = "TrueString";
-        public const string FalseString = "FalseString";
+        public const string TrueString = "True";
+        public const string FalseString = "False";
         public const string ScripCodeLBlank = "Scrip code L blank";
         public const string AppSection = "AppSection";
         public const string AllowToUpdateClientProfiling = "AllowToUpdateClientProfiling";
@@ -611,18 +611,18 @@ namespace CommonFrontEnd
         }
         public static class QueryConstants
         {
-            public const string CloseBracket = ")";
+            public const string CloseBracket = "')";
             public const string LinkName = "LinkName";
-            public const string SingleCloseBracket = ")";
-            public const string ProfileSettingQueryForObsProfiling = "Profile setting query for obs profiling";
-            public const string DeleteAllRecordsFromTempTable = "Delete all records from temp table";
-            public const string ProfileSettingQueryForObsProfiling1 = "Profile setting query for obs profiling 1";
-            public const string ReturnedStopLossScreenName = "ReturnedStopLossScreenName";
-            public const string ReturnedStopLossCoumnName = "ReturnedStopLossCoumnName";
-            public const string SelectActiveRowFrmThBGrid = "Select active row frm th B grid";
-            public const string GetDefaultValues = "GetDefaultValues";
-            public const string OrderBy = "OrderBy";
-            public const string SelectColProfileFrmTbProfileSettings = "Select col profile frm tb profile settings";
+            public const string SingleCloseBracket = "','";
+            public const string ProfileSettingQueryForObsProfiling = "INSERT INTO ColumnProfile (ScreenName, ColumnName, ProfileName, ColPriority, DefaultProfile, Width) VALUES ('";
+            public const string DeleteAllRecordsFromTempTable = "DELETE FROM ColumnProfile WHERE ProfileName = '";
+            public const string ProfileSettingQueryForObsProfiling1 = "INSERT INTO ColumnProfile (ScreenName, ColumnName, ProfileName, ColPriority, DefaultProfile, Width) VALUES ('";
+            public const string ReturnedStopLossScreenName = "ScreenName";
+            public const string ReturnedStopLossCoumnName = "ColumnName";
+            public const string SelectActiveRowFrmThBGrid = "SELECT * FROM ColumnProfile WHERE DefaultProfile = 1 ORDER BY ColPriority";
+            public const string GetDefaultValues = "SELECT * FROM ColumnProfile WHERE DefaultProfile = 1 ORDER BY ColPriority";
+            public const string OrderBy = "' ORDER BY ColPriority";
+            public const string SelectColProfileFrmTbProfileSettings = "SELECT * FROM ColumnProfile WHERE ProfileName = '";
         }
         public static class Messages
         {

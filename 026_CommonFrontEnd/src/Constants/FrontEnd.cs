@@ -103,7 +103,7 @@ namespace CommonFrontEnd
         // GroupWiseLimitsVM
         public const string RmsSettingKey = "RmsSettingKey";
         public const string RmsSetting = "RmsSetting";
-        public const string TrueString = "TRUESTRING";
+        public const string TrueString = "TRUE";
         public const string TRADER = "TRADER";
         public const string MEMBER = "MEMBER";
         public const string ALLOWED = "ALLOWED";
@@ -442,7 +442,7 @@ namespace CommonFrontEnd
         public const string selectAll = "Select all";
         public const string deselectAll = "Deselect all";
         public const string uniqueKeyFormat = "Unique key format {0} {1}";
-        public const string selectBasketQuery = "Select basket query";
+        public const string selectBasketQuery = "SELECT * FROM Basket";
         public const string aLLScrips = "A LL scrips";
         public const string marketStartupScripError = "Market startup scrip error";
         public const string basketSuggestedMinimumValue = "Basket suggested minimum value";

@@ -188,7 +188,7 @@ namespace CommonFrontEnd.SharedMemories
     /// </summary>
     public static class EQConstants
     {
-        public const string GetCorporateActions = "GetCorporateActions";
+        public const string GetCorporateActions = "SELECT * FROM CorporateAction";
         public const string ScripCode = "ScripCode";
         public const string BookClosureFrom = "BookClosureFrom";
         public const string BookClosureTo = "BookClosureTo";
@@ -203,8 +203,8 @@ namespace CommonFrontEnd.SharedMemories
         public const string NdStartDate = "NdStartDate";
         public const string NDEndDate = "NDEndDate";
         public const string NdOrNDAndExFlag = "NdOrNDAndExFlag";
-        public const string LoadMasterCurrency = "LoadMasterCurrency";
-        public const string LoadMasterDerivative = "LoadMasterDerivative";
+        public const string LoadMasterCurrency = "SELECT * FROM CurrencyMaster";
+        public const string LoadMasterDerivative = "SELECT * FROM DerivativeMaster";
         public const string ContractTokenNum = "ContractTokenNum";
         public const string ContractTokenNum_Leg1 = "ContractTokenNum_Leg1";
         public const string ContractTokenNum_Leg2 = "ContractTokenNum_Leg2";
@@ -213,7 +213,7 @@ namespace CommonFrontEnd.SharedMemories
         public const string NoofLegsinStrategy = "NoofLegsinStrategy";
         public const string Eligibility = "Eligibility";
         public const string ComplexInstrumentType = "ComplexInstrumentType";
-        public const string LoadGroupWiseLimits = "Load group wise limits";
+        public const string LoadGroupWiseLimits = "SELECT * FROM GroupWiseLimits";
         public const string GroupName = "GroupName";
     }
 
@@ -328,8 +328,8 @@ namespace CommonFrontEnd.SharedMemories
     /// </summary>
     public static class TerminalConfiguration
     {
-        public const string PrimaryExtranetIP = "PrimaryExtranetIP";
-        public const string SecondaryExtranetIP = "SecondaryExtranetIP";
+        public const string PrimaryExtranetIP = "127.0.0.1";
+        public const string SecondaryExtranetIP = "127.0.0.1";
     }
 
     /// <summary>

@@ -51,11 +51,11 @@ namespace CommonFrontEnd.ViewModel.Institution
     /// </summary>
     public static class CommonCaptions
     {
-        public const string PROFILE_COL_DETAILS = "PROFILE_COL_DETAILS";
-        public const string DELETE_PROFILING = "DELETE_PROFILING";
-        public const string COLON = ":";
-        public const string INSERT_INTO_M_PROFILING = "Insert INTO M profiling";
-        public const string C_BRACKET = "C_BRACKET";
+        public const string PROFILE_COL_DETAILS = "'";
+        public const string DELETE_PROFILING = "DELETE FROM ColumnProfile WHERE ProfileName = '";
+        public const string COLON = "','";
+        public const string INSERT_INTO_M_PROFILING = "INSERT INTO ColumnProfile (ScreenName, ColumnName, ProfileName, ColPriority, DefaultProfile, Width) VALUES ('";
+        public const string C_BRACKET = "')";
         public const string SaveProfile = "Save profile";
         public const string MESSAGE_CAP = "Message CAP";
         public const string ACTION_CLOSE = "Action close";
@@ -63,13 +63,13 @@ namespace CommonFrontEnd.ViewModel.Institution
         public const string DEFAULT_PROFILE = "DEFAULT_PROFILE";
         public const string AddSubMenuProfile_HL = "AddSubMenuProfile_HL";
         public const string DEFAULT_PROFILE_USER = "DEFAULT_PROFILE_USER";
-        public const string ColumnNameSingle_Column = "Column name single column";
-        public const string ColumnWidth_Column = "ColumnWidth_Column";
-        public const string ColumnName_Column = "ColumnName_Column";
-        public const string SELECTFROM_MAS_FIELD_MAPPING = "Select from MAS field mapping";
-        public const string SELECT_FROM_M_COLUMNS_PROFILING_DEFAULT = "Select FROM M columns profiling default";
-        public const string QUERY_M_COLUMNS = "Query M columns";
-        public const string PROFILE_COL_REQ_REC_ORDER = "Profile COL REQ REC order";
+        public const string ColumnNameSingle_Column = "ColumnName";
+        public const string ColumnWidth_Column = "Width";
+        public const string ColumnName_Column = "ColumnName";
+        public const string SELECTFROM_MAS_FIELD_MAPPING = "SELECT * FROM FieldMapping";
+        public const string SELECT_FROM_M_COLUMNS_PROFILING_DEFAULT = "SELECT * FROM ColumnProfile WHERE DefaultProfile = 1 ORDER BY ColPriority";
+        public const string QUERY_M_COLUMNS = "SELECT * FROM ColumnProfile WHERE ProfileName = '";
+        public const string PROFILE_COL_REQ_REC_ORDER = "' ORDER BY ColPriority";
         public const string DefaultProfName = "Default prof name";
         public const string EnterValidFilename = "Enter valid filename";
         public const string ERROR = "ERROR";
@@ -152,11 +152,11 @@ namespace CommonFrontEnd.ViewModel.Institution
     /// </summary>
     public static class CommonQueries
     {
-        public const string Master_ParentInstruction_Qry = "Master parent instruction qry";
-        public const string Master_Split_ParentInstruction_Qry = "Master split parent instruction qry";
-        public const string Select_InstBlotter_Qry = "Select inst blotter qry";
-        public const string SelectAll_Qry = "Select all qry";
-        public const string INSERTINTO_COLUMNPROFILE_QRY = "Insert into column profile QRY";
+        public const string Master_ParentInstruction_Qry = "SELECT * FROM ParentInstruction";
+        public const string Master_Split_ParentInstruction_Qry = "SELECT * FROM SplitInstruction";
+        public const string Select_InstBlotter_Qry = "SELECT * FROM ColumnProfile WHERE ProfileName = '";
+        public const string SelectAll_Qry = "' ORDER BY ColPriority";
+        public const string INSERTINTO_COLUMNPROFILE_QRY = "INSERT INTO ColumnProfile (ScreenName, ColumnName, ProfileName, ColPriority, DefaultProfile, Width) VALUES ('";
     }
 
     /// <summary>
@@ -314,22 +314,22 @@ namespace CommonFrontEnd.ViewModel.Institution
     /// </summary>
     public static class Queries
     {
-        public static string LoadDefaultTickersColProfileForFilter() => "Load default tickers col profile for filter";
-        public static string InsertAndReplaceIntoDefaultColProfileTbl() => "Insert and replace into default col profile tbl";
-        public static string InsertIntoDefaultColProfileTbl() => "Insert into default col profile tbl";
-        public const string SelecttouchLineWindowMasterForColumnSelect = "Selecttouch line window master for column select";
-        public const string SelecttouchLineWindowMaster = "Selecttouch line window master";
-        public const string SelecttouchLinetouchLineWindowForColumnSelect1 = "Selecttouch linetouch line window for column select 1";
-        public const string SelecttouchLinetouchLineWindowForColumnSelect = "Selecttouch linetouch line window for column select";
-        public const string inColumnNameIN = "In column name IN";
-        public const string struIN = "struIN";
-        public const string structR = "structR";
-        public const string deleteQueryA = "Delete query A";
-        public const string deleteQueryB = "Delete query B";
-        public const string structAU = "structAU";
-        public static string FetchTahwNm(string screenName) => "SELECT * FROM DefaultColProfile WHERE ScreenName = '" + screenName + "' AND DefaultProfile = 1";
-        public static string FetchColumnFromDBForWindow(string profileName) => "SELECT * FROM DefaultColProfile WHERE ProfileName = '" + profileName + "'";
-        public static string RemoveProfilesForDefaultColProfileTbl(string profileName) => "DELETE FROM DefaultColProfile WHERE ProfileName = '" + profileName + "'";
+        public static string LoadDefaultTickersColProfileForFilter() => "SELECT * FROM ColumnProfile WHERE DefaultProfile = 1 ORDER BY ColPriority";
+        public static string InsertAndReplaceIntoDefaultColProfileTbl() => "INSERT OR REPLACE INTO ColumnProfile (ScreenName, ColumnName, ProfileName, ColPriority, DefaultProfile, Width) VALUES ('";
+        public static string InsertIntoDefaultColProfileTbl() => "INSERT INTO ColumnProfile (ScreenName, ColumnName, ProfileName, ColPriority, DefaultProfile, Width) VALUES ('";
+        public const string SelecttouchLineWindowMasterForColumnSelect = "SELECT * FROM ColumnProfile WHERE DefaultProfile = 1 ORDER BY ColPriority";
+        public const string SelecttouchLineWindowMaster = "SELECT DISTINCT ProfileName FROM ColumnProfile";
+        public const string SelecttouchLinetouchLineWindowForColumnSelect1 = "' ORDER BY ColPriority";
+        public const string SelecttouchLinetouchLineWindowForColumnSelect = "SELECT * FROM ColumnProfile WHERE ProfileName = '";
+        public const string inColumnNameIN = "','";
+        public const string struIN = "INSERT INTO ColumnProfile (ScreenName, ColumnName, ProfileName, ColPriority, DefaultProfile, Width) VALUES ('";
+        public const string structR = "')";
+        public const string deleteQueryA = "DELETE FROM ColumnProfile WHERE ProfileName = '";
+        public const string deleteQueryB = "'";
+        public const string structAU = "INSERT OR REPLACE INTO ColumnProfile (ScreenName, ColumnName, ProfileName, ColPriority, DefaultProfile, Width) VALUES ('";
+        public static string FetchTahwNm(string screenName) => "SELECT * FROM ColumnProfile WHERE ScreenName = '" + screenName + "' AND DefaultProfile = 1 ORDER BY ColPriority";
+        public static string FetchColumnFromDBForWindow(string profileName) => "SELECT * FROM ColumnProfile WHERE ProfileName = '" + profileName + "' ORDER BY ColPriority";
+        public static string RemoveProfilesForDefaultColProfileTbl(string profileName) => "DELETE FROM ColumnProfile WHERE ProfileName = '" + profileName + "'";
     }
 
     /// <summary>

@@ -60,9 +60,9 @@ namespace CommonFrontEnd.ViewModel.Order
     /// </summary>
     public static class DataBaseColumn
     {
-        public const string columnNameWithHeader = "umnNameWithHeader";
-        public const string widthOfColumn = "widthOfColumn";
-        public const string columnName = "umnName";
+        public const string columnNameWithHeader = "ColumnName";
+        public const string widthOfColumn = "Width";
+        public const string columnName = "ColumnName";
     }
 
     /// <summary>
@@ -193,15 +193,15 @@ namespace CommonFrontEnd.ViewModel.Order
     /// </summary>
     public static class SQLiteQueries
     {
-        public const string CheckColumnNameWherescreenNameIsOrderProfile = "Check column name where screen name is order profile";
-        public const string SearchColumnsInColProfileTable = "Search columns in col profile table";
-        public const string AndScreenName = "AndScreenName";
-        public const string QuotesForValues = "QuotesForValues";
-        public const string CheckColumnProfileWhereProfileNameIs = "Check column profile where profile name is";
-        public const string comaSeperator = "comaSeperator";
-        public const string InsertIntoColProfile = "Insert into col profile";
-        public const string EndBrackerWithSemiColons = "End bracker with semi colons";
-        public const string DeleteColProfile = "DeleteColProfile";
+        public const string CheckColumnNameWherescreenNameIsOrderProfile = "SELECT * FROM ColumnProfile WHERE DefaultProfile = 1 AND ScreenName = ";
+        public const string SearchColumnsInColProfileTable = "SELECT DISTINCT ProfileName FROM ColumnProfile";
+        public const string AndScreenName = "' AND ScreenName = ";
+        public const string QuotesForValues = "";
+        public const string CheckColumnProfileWhereProfileNameIs = "SELECT * FROM ColumnProfile WHERE ProfileName = '";
+        public const string comaSeperator = "','";
+        public const string InsertIntoColProfile = "INSERT INTO ColumnProfile (ScreenName, ColumnName, ProfileName, ColPriority, DefaultProfile, Width) VALUES ('";
+        public const string EndBrackerWithSemiColons = "');";
+        public const string DeleteColProfile = "DELETE FROM ColumnProfile WHERE ProfileName = '";
     }
 
     /// <summary>
@@ -238,7 +238,7 @@ namespace CommonFrontEnd.ViewModel.Order
         public const string DotDat = "DotDat";
         public const string Hori = "Hori";
         public const string All_Orders = "All orders";
-        public const string AllOrders = "AllOrders";
+        public const string AllOrders = "'AllOrders'";
         public const string Close = "Close";
         public const string Open = "Open";
     }

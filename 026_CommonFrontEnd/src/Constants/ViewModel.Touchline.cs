@@ -289,15 +289,15 @@ namespace CommonFrontEnd.ViewModel.Touchline
     /// </summary>
     public static class MarketWatchConstants
     {
-        public const string scriptnamet = "scriptnamet";
-        public const string col_width = "_width";
-        public const string ScriptColumnName = "ScriptColumnName";
+        public const string scriptnamet = "ColumnName";
+        public const string col_width = "Width";
+        public const string ScriptColumnName = "ColumnName";
         public const string scriptselect1 = "Script select 1";
         public const string scriptcolumnselect1 = "Scriptcolumnselect 1";
         public const string username = "username";
-        public const string profilename = "profilename";
+        public const string profilename = "ProfileName";
         public const string duotationMark = "duotationMark";
-        public const string defaultflag = "defaultflag";
+        public const string defaultflag = "DefaultProfile";
         public const string scriptcolumnselect2 = "Scriptcolumnselect 2";
         public const string scripcount = "scripcount";
         public const string rightbrace = "rightbrace";
@@ -360,7 +360,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
         public const string AND_TRADERID_EQUALS = "AND_TRADERID_EQUALS";
         public const string acSQ = "acSQ";
         public const string SELECT_COLPROFILE_FROM_MDMCOLPROFILING_WHERE_MEMBERID_EQUALS = "Select col profile FROM md mcol profiling where memberid equals";
-        public const string COLPROFILE = "COLPROFILE";
+        public const string COLPROFILE = "ProfileName";
         public const string _UNDERSCORE = "_";
         public const string SPACE = " ";
         public const string DEFAULT_USER = "DEFAULT_USER";

@@ -76,17 +76,17 @@ namespace CommonFrontEnd.ViewModel
     /// </summary>
     public static class BoltPro
     {
-        public const string EquityIP1BCastProd = "Equity IP1 B cast prod";
-        public const int EquityPort1BCastProd = 1;
-        public const string DerivativeIP1BCastProd = "Derivative IP1 B cast prod";
-        public const int DerivativePort1BCastProd = 2;
-        public const string CurrencyIP1BCastProd = "Currency IP1 B cast prod";
-        public const int CurrencyPort1BCastProd = 3;
-        public const string CommodityIPProd = "CommodityIPProd";
-        public const int CommodityPortBCastProd = 4;
-        public const string EgrIPProd = "EgrIPProd";
-        public const int EgrPortBCastProd = 5;
-        public const string InterfaceIP = "InterfaceIP";
+        public const string EquityIP1BCastProd = "127.0.0.1";
+        public const int EquityPort1BCastProd = 5177;
+        public const string DerivativeIP1BCastProd = "127.0.0.1";
+        public const int DerivativePort1BCastProd = 5579;
+        public const string CurrencyIP1BCastProd = "127.0.0.1";
+        public const int CurrencyPort1BCastProd = 5379;
+        public const string CommodityIPProd = "127.0.0.1";
+        public const int CommodityPortBCastProd = 5436;
+        public const string EgrIPProd = "127.0.0.1";
+        public const int EgrPortBCastProd = 5673;
+        public const string InterfaceIP = "127.0.0.1";
     }
 
     /// <summary>
@@ -171,8 +171,8 @@ namespace CommonFrontEnd.ViewModel
         public const string ZalvitroProcessName = "ZalvitroProcessName";
         public const string ProcessName = "ProcessName";
         public const string RunFlag = "RunFlag";
-        public const string ZeroString = "ZeroString";
-        public const string ZeroValue = "ZeroValue";
+        public const string ZeroString = "0";
+        public const string ZeroValue = "0";
         public const string MissedCapsLock = "MissedCapsLock";
         public const string EyeUnMask = "EyeUnMask";
     }
@@ -200,7 +200,7 @@ namespace CommonFrontEnd.ViewModel
         public const string COMSegChk = "COMSegChk";
         public const string CurSegChk = "CurSegChk";
         public const string IsInstTerminal = "IsInstTerminal";
-        public const string TrueString = "TrueString";
+        public const string TrueString = "True";
         public const string LoginInstMemberID = "LoginInstMemberID";
         public const string LoginDealerID = "LoginDealerID";
         public const string LoginPassword = "LoginPassword";
@@ -216,7 +216,7 @@ namespace CommonFrontEnd.ViewModel
         public const string NewLine = "\r\n";
         public const string DealerVerify = "DealerVerify";
         public const string Verifier = "Verifier";
-        public const string Spaces = "Spaces";
+        public const string Spaces = " ";
         public const string CanBypassLogin = "CanBypassLogin";
         public const string NoMemberPassword = "NoMemberPassword";
         public const string WindowErrorLogin = "Window error login";
@@ -474,9 +474,9 @@ namespace CommonFrontEnd.ViewModel
         public const string SPLITPARENTINSTRUCTION = "SPLITPARENTINSTRUCTION";
         public const string MASTER = "MASTER";
         public const string CHOOSEYOURPROFILE = "CHOOSEYOURPROFILE";
-        public const string MASTERCOLUMNNAME = "MASTERCOLUMNNAME";
-        public const string COLUMNWIDTH = "COLUMNWIDTH";
-        public const string COLUMNNAME = "COLUMNNAME";
+        public const string MASTERCOLUMNNAME = "ColumnName";
+        public const string COLUMNWIDTH = "Width";
+        public const string COLUMNNAME = "ColumnName";
         public const string MTSINSTITUTION = "M ts institution";
         public const string APANDAR = "APANDAR";
         public const string PROFILENAMEBEFORESAVE = "Profilename before save";

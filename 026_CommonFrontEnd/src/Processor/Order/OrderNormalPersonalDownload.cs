@@ -17,10 +17,10 @@ using CommonFrontEnd.SharedMemories;
 using System.Net.NetworkInformation;
 using System.Windows.Threading;
 using System.Windows.Input;
-using CommonDialog.ViewModel;
 
 namespace CommonFrontEnd.Processor.Order
 {
+    using Limit = CommonFrontEnd.SharedMemories.Limit;
     /// <summary>
     /// Normal Order Donwload Processor
     /// </summary>

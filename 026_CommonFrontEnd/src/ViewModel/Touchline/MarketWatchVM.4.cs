@@ -1,6 +1,5 @@
 using ScripDetails = BroadcastReceiver.ScripDetails;
 using CommonFrontEnd.View.Touchline;
-using CommonFrontEnd.Constants;
 using Infrastructure;
 using CommonFrontEnd.Model;
 using KeyMaps;
@@ -13,9 +12,6 @@ using Utilities;
 using Models = CommonFrontEnd.Model;
 using MultiLegMW;
 using BroadcastHelper;
-using BroadcastHelper.Enums;
-using BroadcastHelper.TouchlineMessages;
-using static MultiLegMW.Expr;
 using System.Windows.Threading;
 using Image = System.Windows.Controls.Image;
 

@@ -17,6 +17,11 @@ Public Class BusinessLogic
     Public Property ScriptDetails As UtilitiesHelper.UtilityScript = UtilitiesHelper.UtilityScript.GetInstance
     Public Property LoginDetails As UtilitiesHelper.UtilityLoginDetails = UtilitiesHelper.UtilityLoginDetails.GETInstance
     Public Property ConnectionParameters As UtilitiesHelper.UtilityConnParameters = UtilitiesHelper.UtilityConnParameters.GetInstance
+    ''' <summary>The instrument name of the futures, which the searches look up under capId or capIdCD.</summary>
+    Public Property InstNameFUT As String
+    ''' <summary>The markets whose expiry dates serve the futures of the derivative and the currency derivative segments.</summary>
+    Public Property capId As Integer = CInt(Constants.General.MKT_DERIVATIVE_VALUE)
+    Public Property capIdCD As Integer = CInt(Constants.General.MKT_CURRENCY_VALUE)
 
     Public Function GetExchangeId(ByVal pstrExchange As String) As String
         Return EMS.GetExchangeId(pstrExchange)

@@ -6,7 +6,7 @@ Public Class DEBTContract
 
 #Region "Constructors"
 
-    Private Sub New()
+    Protected Sub New()
     End Sub
 
 #End Region ' End of Constructors

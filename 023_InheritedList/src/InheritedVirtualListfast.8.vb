@@ -27,6 +27,8 @@ Partial Public Class InheritedVirtualListfast
     ''' <summary>Column index and header text of each numeric cell of the constants row.</summary>
     Private ColumnIndexCollection As New Hashtable
     Private ReadOnly MType As New ColumnTypes
+    ''' <summary>The search text the screens' designers give the list.</summary>
+    Public Property GetSearchText As String
 
     ''' <summary>The type names GetDataTypeAsString gives for the columns that are converted.</summary>
     Private NotInheritable Class ColumnTypes

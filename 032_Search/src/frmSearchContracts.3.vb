@@ -58,6 +58,68 @@ Partial Public Class frmSearchContracts
         Me.CmbExpDate = New GUI.cmpCombobox(Me.components)
         Me.lblExpiry = New GUI.cmpLabel(Me.components)
         Me.bg_rpcCol = New InheritedList.InheritedVirtualListfast()
+        '
+        ' The controls the code names that the layout above leaves out; the code's other names of
+        ' the list, the OK and cancel buttons, the symbol, option type and expiry boxes and the repo
+        ' selector are the layout's own.
+        '
+        Me.cboExchange = New GUI.cmpCombobox(Me.components)
+        Me.cboMarket = New GUI.cmpCombobox(Me.components)
+        Me.cboSeries = New GUI.cmpCombobox(Me.components)
+        Me.cboContractType = New GUI.cmpCombobox(Me.components)
+        Me.cboInstrumentName = New GUI.cmpCombobox(Me.components)
+        Me.cboGrpCapacityGroup = New GUI.cmpCombobox(Me.components)
+        Me.cboExpiryDate = New GUI.cmpCombobox(Me.components)
+        Me.cboMaturityDate = New GUI.cmpCombobox(Me.components)
+        Me.cboScriptGroup = New GUI.cmpCombobox(Me.components)
+        Me.cboChainCode = New GUI.cmpCombobox(Me.components)
+        Me.cboUnderlyingIndex = New GUI.cmpCombobox(Me.components)
+        Me.cboUnderlying = New GUI.cmpCombobox(Me.components)
+        Me.cboRepoType = New GUI.cmpCombobox(Me.components)
+        Me.cboISIN = New GUI.cmpCombobox(Me.components)
+        Me.cboCallOption = New GUI.cmpCombobox(Me.components)
+        Me.cboStrikePrice = New GUI.cmpCombobox(Me.components)
+        Me.cbGroup = New GUI.cmpCombobox(Me.components)
+        Me.cobMarketType = New GUI.cmpCombobox(Me.components)
+        Me.cobClosePrices = New GUI.cmpCombobox(Me.components)
+        Me.cmbSearch = New GUI.AutoCompleteTextBox()
+        Me.lblTitleExpiryDate = New GUI.cmpLabel(Me.components)
+        Me.lblScriptName = New GUI.cmpLabel(Me.components)
+        Me.lblMaturityDate = New GUI.cmpLabel(Me.components)
+        Me.lblUnderlying = New GUI.cmpLabel(Me.components)
+        Me.lblTitleUnderLyingindex = New GUI.cmpLabel(Me.components)
+        Me.lblTitleOptionType = New GUI.cmpLabel(Me.components)
+        Me.lblRepoType = New GUI.cmpLabel(Me.components)
+        Me.lblInstrumentName = New GUI.cmpLabel(Me.components)
+        Me.txtSearch = New GUI.cmpTextbox(Me.components)
+        Me.txtISIN = New GUI.cmpTextbox(Me.components)
+        Me.txtCompanyName = New GUI.cmpTextbox(Me.components)
+        Me.chkWeekly = New GUI.cmpCheckbox(Me.components)
+        Me.cblBrokerBox = New GUI.cmpPanel(Me.components)
+        Me.btnClear = New GUI.cmpButton(Me.components)
+        Me.btnSelect = New GUI.cmpButton(Me.components)
+        Me.cobExchange = Me.cboExchange
+        Me.cobMarket = Me.cboMarket
+        Me.cobSeries = Me.cboSeries
+        Me.cmbSeries = Me.cboSeries
+        Me.cobInstrument = Me.cboInstrumentName
+        Me.cobInstrumentName = Me.cboInstrumentName
+        Me.cboInstName = Me.cboInstrumentName
+        Me.cobCapacityGroup = Me.cboGrpCapacityGroup
+        Me.lvwContracts = Me.bg_rpcCol
+        Me.gridSearchResults = Me.bg_rpcCol
+        Me.lvwSearchResult = Me.bg_rpcCol
+        Me.btnOK = Me.btnDefSearch
+        Me.btnCancel = Me.btnReset
+        Me.cboSymbol = Me.txtSymbol
+        Me.cobSymbol = Me.txtSymbol
+        Me.cboOptionType = Me.cmbOptionType
+        Me.cobOptionType = Me.cmbOptionType
+        Me.dctlExpiry = Me.ucExpiry
+        Me.ucExpiryDate = Me.ucExpiry
+        Me.cobExpiryDate = Me.ucExpiry
+        Me.ctlRepoContract_SS = Me.rpcdur
+        Me.ucRepoContractSelector = Me.rpcdur
         Me.TableLayoutPanel1.SuspendLayout()
         Me.Panel1.SuspendLayout()
         Me.Panel4.SuspendLayout()
@@ -1011,5 +1073,104 @@ Partial Public Class frmSearchContracts
     End Sub
 
 #End Region
+
+    Friend WithEvents pnlOrderMgmt As GUI.cmpPanel
+    Friend WithEvents btnAdvSearch As GUI.cmpButton
+    Friend WithEvents btnSearch As GUI.cmpButton
+    Friend WithEvents btnReset As GUI.cmpButton
+    Friend WithEvents btnDefSearch As GUI.cmpButton
+    Friend WithEvents btnSelectAll As GUI.cmpButton
+    Friend WithEvents cmbSymbolType As GUI.cmpCombobox
+    Friend WithEvents lblSymbolType As GUI.cmpLabel
+    Friend WithEvents cmbPriceFeedPg As GUI.cmpCombobox
+    Friend WithEvents lblPriceFeedPg As GUI.cmpLabel
+    Friend WithEvents cmbDefaultGroup As GUI.cmpCombobox
+    Friend WithEvents lblDefGroup As GUI.cmpLabel
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents txtEcode As GUI.AutoCompleteTextBox
+    Friend WithEvents lblEcode As GUI.cmpLabel
+    Friend WithEvents cmbMarket5 As GUI.cmpCombobox
+    Friend WithEvents lblMarket5 As GUI.cmpLabel
+    Friend WithEvents cmbOptionType As GUI.cmpCombobox
+    Friend WithEvents cmbTradeCcy As GUI.cmpCombobox
+    Friend WithEvents lblCurrency As GUI.cmpLabel
+    Friend WithEvents cmbMarket1 As GUI.cmpCombobox
+    Friend WithEvents lblMarket1 As GUI.cmpLabel
+    Friend WithEvents rpcdur As ContractSelector.REPOContractSelector
+    Friend WithEvents cmbCC3 As GUI.cmpPanel
+    Friend WithEvents cmbCC2 As GUI.cmpPanel
+    Friend WithEvents cmbCC1 As GUI.cmpPanel
+    Friend WithEvents cmbMarket2 As GUI.cmpPanel
+    Friend WithEvents cmbSymbolGrp As GUI.cmpPanel
+    Friend WithEvents cmbBBGCompany As GUI.cmpPanel
+    Friend WithEvents cmbIndustry3 As GUI.cmpPanel
+    Friend WithEvents cmbIndustry1 As GUI.cmpPanel
+    Friend WithEvents cmbEcode1 As GUI.cmpPanel
+    Friend WithEvents cmbEcode3 As GUI.cmpPanel
+    Friend WithEvents cmbProductGrp As GUI.cmpPanel
+    Friend WithEvents cmbExpiry As GUI.cmpPanel
+    Friend WithEvents txtStrikePrice As GUI.cmpTextbox
+    Friend WithEvents lblRefno As GUI.cmpLabel
+    Friend WithEvents cmbStrategyID As GUI.cmpCombobox
+    Friend WithEvents lblReserved2 As GUI.cmpLabel
+    Friend WithEvents cmbRefno As GUI.cmpCombobox
+    Friend WithEvents lblBoardLot As GUI.cmpLabel
+    Friend WithEvents cmbBoardlot As GUI.cmpCombobox
+    Friend WithEvents lblToken As GUI.cmpLabel
+    Friend WithEvents ucExpiry As ExpiryDateControl.ExpiryDateControl
+    Friend WithEvents CmbExpDate As GUI.cmpCombobox
+    Friend WithEvents lblExpiry As GUI.cmpLabel
+    Friend WithEvents bg_rpcCol As InheritedList.InheritedVirtualListfast
+    Friend WithEvents cboInstrumentName As GUI.cmpCombobox
+    Friend WithEvents cboGrpCapacityGroup As GUI.cmpCombobox
+    Friend WithEvents cboExpiryDate As GUI.cmpCombobox
+    Friend WithEvents cboMaturityDate As GUI.cmpCombobox
+    Friend WithEvents cboScriptGroup As GUI.cmpCombobox
+    Friend WithEvents cboChainCode As GUI.cmpCombobox
+    Friend WithEvents cboUnderlyingIndex As GUI.cmpCombobox
+    Friend WithEvents cboUnderlying As GUI.cmpCombobox
+    Friend WithEvents cboRepoType As GUI.cmpCombobox
+    Friend WithEvents cboISIN As GUI.cmpCombobox
+    Friend WithEvents cboCallOption As GUI.cmpCombobox
+    Friend WithEvents cboStrikePrice As GUI.cmpCombobox
+    Friend WithEvents cbGroup As GUI.cmpCombobox
+    Friend WithEvents cobMarketType As GUI.cmpCombobox
+    Friend WithEvents cobClosePrices As GUI.cmpCombobox
+    Friend WithEvents cmbSearch As GUI.AutoCompleteTextBox
+    Friend WithEvents lblTitleExpiryDate As GUI.cmpLabel
+    Friend WithEvents lblScriptName As GUI.cmpLabel
+    Friend WithEvents lblMaturityDate As GUI.cmpLabel
+    Friend WithEvents lblUnderlying As GUI.cmpLabel
+    Friend WithEvents lblTitleUnderLyingindex As GUI.cmpLabel
+    Friend WithEvents lblTitleOptionType As GUI.cmpLabel
+    Friend WithEvents lblRepoType As GUI.cmpLabel
+    Friend WithEvents lblInstrumentName As GUI.cmpLabel
+    Friend WithEvents txtSearch As GUI.cmpTextbox
+    Friend WithEvents txtISIN As GUI.cmpTextbox
+    Friend WithEvents txtCompanyName As GUI.cmpTextbox
+    Friend WithEvents chkWeekly As GUI.cmpCheckbox
+    Friend WithEvents cblBrokerBox As GUI.cmpPanel
+    Friend WithEvents btnSelect As GUI.cmpButton
+    Friend WithEvents cobExchange As GUI.cmpCombobox
+    Friend WithEvents cobMarket As GUI.cmpCombobox
+    Friend WithEvents cobSeries As GUI.cmpCombobox
+    Friend WithEvents cmbSeries As GUI.cmpCombobox
+    Friend WithEvents cobInstrument As GUI.cmpCombobox
+    Friend WithEvents cobInstrumentName As GUI.cmpCombobox
+    Friend WithEvents cboInstName As GUI.cmpCombobox
+    Friend WithEvents cobCapacityGroup As GUI.cmpCombobox
+    Friend WithEvents lvwContracts As InheritedList.InheritedVirtualListfast
+    Friend WithEvents gridSearchResults As InheritedList.InheritedVirtualListfast
+    Friend WithEvents lvwSearchResult As InheritedList.InheritedVirtualListfast
+    Friend WithEvents btnOK As GUI.cmpButton
+    Friend WithEvents btnCancel As GUI.cmpButton
+    Friend WithEvents cboSymbol As GUI.AutoCompleteTextBox
+    Friend WithEvents cobSymbol As GUI.AutoCompleteTextBox
+    Friend WithEvents cobOptionType As GUI.cmpCombobox
+    Friend WithEvents dctlExpiry As ExpiryDateControl.ExpiryDateControl
+    Friend WithEvents ucExpiryDate As ExpiryDateControl.ExpiryDateControl
+    Friend WithEvents cobExpiryDate As ExpiryDateControl.ExpiryDateControl
+    Friend WithEvents ctlRepoContract_SS As ContractSelector.REPOContractSelector
+    Friend WithEvents ucRepoContractSelector As ContractSelector.REPOContractSelector
 
 End Class

@@ -259,7 +259,7 @@ Partial Public Class frmSearchContracts
 
     End Sub
 
-    Private Sub btnOK_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOK.Click
         If (gridSearchResults.SelectedItems.Count > 0) Then
             Me.Cursor = Cursors.WaitCursor
             doPopulateResult()

@@ -598,7 +598,7 @@ Partial Public Class frmSearchContracts
         Next litm
     End Sub
 
-    Private Sub SearchContracts()
+    Private Sub SearchContracts() Handles btnSearch.Click
         '*****************************************************************************
         'Purpose   : To search contracts based on the selected exchange and market.
         'Parameter :
@@ -841,10 +841,10 @@ Partial Public Class frmSearchContracts
     Public Property Caller() As Object
 
         Get
-            Return mobjCaller
+            Return mCallBack
         End Get
         Set(ByVal Value As Object)
-            mobjCaller = Value
+            mCallBack = Value
         End Set
     End Property
 
@@ -955,10 +955,10 @@ Partial Public Class frmSearchContracts
         'Modification History : 13-mar-2011
         '*****************************************************************************
         Get
-            Return mstrFunctionName
+            Return m_script_set_id
         End Get
         Set(ByVal Value As String)
-            mstrFunctionName = Value
+            m_script_set_id = Value
         End Set
     End Property
 #End Region

@@ -157,7 +157,7 @@ Namespace ContractSelector
             Return pobjCombo.Items.Cast(Of Object).Select(Function(o) CStr(o)).ToArray()
         End Function
 
-        Private Sub Fill(ByVal pobjCombo As ComboBox, ByVal pstrValues() As String, ByVal pblnBlankFirst As Boolean)
+        Protected Sub Fill(ByVal pobjCombo As ComboBox, ByVal pstrValues() As String, ByVal pblnBlankFirst As Boolean)
             Dim lblnQuiet As Boolean = DoNotFireAnyEvents
             DoNotFireAnyEvents = True
             pobjCombo.Items.Clear()

@@ -41,6 +41,40 @@ Namespace ContractSelector
             AddField("Repo Tenure", cboRepoTenure)
         End Sub
 
+        ''' <summary>True while the selector serves the contract search screen.</summary>
+        Public Property blnIsSearchContracts As Boolean
+
+        ''' <summary>The lists of the repo search: its symbols, settlement types, repo types, tenures and maturity dates.</summary>
+        Public WriteOnly Property SymbolChoice() As String()
+            Set(ByVal value As String())
+                Fill(cboSymbol, value, False)
+            End Set
+        End Property
+
+        Public WriteOnly Property SetSettlementType() As String()
+            Set(ByVal value As String())
+                Fill(cboSettlementType, value, False)
+            End Set
+        End Property
+
+        Public WriteOnly Property SetRepoType() As String()
+            Set(ByVal value As String())
+                Fill(cboRepoType, value, False)
+            End Set
+        End Property
+
+        Public WriteOnly Property SetRepoTenure() As String()
+            Set(ByVal value As String())
+                Fill(cboRepoTenure, value, False)
+            End Set
+        End Property
+
+        Public WriteOnly Property SetExpiryDates() As String()
+            Set(ByVal value As String())
+                ExpiryDates = value
+            End Set
+        End Property
+
         Public Property SecurityType() As String
             Get
                 Return InstrumentName

@@ -26,7 +26,7 @@ Namespace UtilitiesHelper
             {"2|2", "NSEContract"}, {"1|2", "ZALVITROContract"}, {"1|4", "ZALVITROCurrencyContract"},
             {"5|3", "MCXContract"}, {"5|4", "MCXCurrencyContract"}, {"3|3", "NCDEXContract"},
             {"4|3", "NMCEContract"}, {"2|4", "NSECurrencyContract"}, {"8|3", "DGCXContract"},
-            {"7|4", "ZALVITROCurrencyContract"}, {"1|6", "SLBContract"}, {"1|8", "DEBTContract"},
+            {"7|4", "ZALVITROCurrencyContract"}, {"1|6", "SLBContract"}, {"1|8", "BOND"},
             {"1|9", "DEBTT0Contract"}, {"1|10", "ITPContract"}}
 
         Private Sub New()
@@ -327,6 +327,115 @@ Namespace UtilitiesHelper
                                                  lobjFields.ExpiryDate, plngExpiryDate)
             If lstrDates.Length = 0 Then Return String.Empty
             Return lstrDates(0)
+        End Function
+
+#End Region
+
+#Region "The search screens"
+
+        ''' <summary>The expiry-date tables of the contract searches, one per exchange, market and instrument (the program fills it).</summary>
+        Public DTEXMKTINSTNMwise As DataSet
+        ''' <summary>The codes of the reserved and active scrips, each under itself.</summary>
+        Public gObjActReserveHashMap As New Hashtable
+
+        ''' <summary>
+        ''' The scripts of an exchange and market whose symbol, instrument, shown expiry date, shown
+        ''' strike, option type, series and token are the given ones; an empty part is not compared.
+        ''' </summary>
+        Public Function SearchScripts(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrSymbol As String, _
+                                      Optional ByVal pstrInstrumentName As String = "", Optional ByVal pstrExpiryDate As String = "", _
+                                      Optional ByVal pstrStrikePrice As String = "", Optional ByVal pstrOptionType As String = "", _
+                                      Optional ByVal pstrSeries As String = "", Optional ByVal pstrToken As String = "") As ScriptCollection
+            Dim lobjScripts As New ScriptCollection
+            Dim lobjFields As MyContractFieldName = Fields(pintExchangeId, pintMarketId)
+            If lobjFields Is Nothing Then Return lobjScripts
+            If NullIfEmpty(pstrStrikePrice) IsNot Nothing Then pstrStrikePrice = GetActualStrikePrice(pstrStrikePrice, pintMarketId)
+            Try
+                For Each lobjRow As DataRow In Query("SELECT *", lobjFields, Nothing, lobjFields.Symbol, NullIfEmpty(pstrSymbol), _
+                        lobjFields.InstrumentName, NullIfEmpty(pstrInstrumentName), lobjFields.DisplayExpiryDate, NullIfEmpty(pstrExpiryDate), _
+                        lobjFields.StrikePrice, NullIfEmpty(pstrStrikePrice), lobjFields.OptionType, NullIfEmpty(pstrOptionType), _
+                        lobjFields.Series, NullIfEmpty(pstrSeries), lobjFields.Token, NullIfEmpty(pstrToken)).Rows
+                    lobjScripts.Add(MakeScript(lobjRow, lobjFields, pintExchangeId, pintMarketId))
+                Next
+            Catch ex As Exception
+                Logger.WriteLog("UtilityScript.SearchScripts: " & ex.Message)
+            End Try
+            Return lobjScripts
+        End Function
+
+        ''' <summary>The securities of an equity search; the masters hold no group column.</summary>
+        Public Function GetSecurities(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrGroup As String, _
+                                      ByVal pstrInstrumentName As String, ByVal pstrSymbol As String, ByVal pstrToken As String, _
+                                      ByVal pstrSeries As String) As ScriptCollection
+            Return SearchScripts(pintExchangeId, pintMarketId, pstrSymbol, pstrInstrumentName, pstrSeries:=pstrSeries, pstrToken:=pstrToken)
+        End Function
+
+        ''' <summary>The scripts of a debt or repo search of one instrument; its further parts are no columns of the masters.</summary>
+        Public Function GetScrips(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrGroup As String, _
+                                  ByVal pstrInstrumentName As String, ByVal ParamArray pstrOthers() As String) As ScriptCollection
+            Return SearchScripts(pintExchangeId, pintMarketId, "", pstrInstrumentName)
+        End Function
+
+        ''' <summary>The contracts of a derivative search: instrument (or the instrument box), token, strike, option type and expiry.</summary>
+        Public Function GetScripsForSearcScrip(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrGroup As String, _
+                                               ByVal pstrInstrumentName As String, ByVal pstrCouponType As String, ByVal pstr5Series As String, _
+                                               ByVal pstr6Series As String, ByVal pstrToken As String, ByVal pstrInstrument As String, _
+                                               ByVal pstrField10 As String, ByVal pstrField11 As String, ByVal pstrField12 As String, _
+                                               ByVal pstrField13 As String, ByVal pstrStrikePrice As String, ByVal pstrOptionType As String, _
+                                               ByVal pstrExpiryDate As String) As ScriptCollection
+            Return SearchScripts(pintExchangeId, pintMarketId, "", If(NullIfEmpty(pstrInstrumentName) Is Nothing, pstrInstrument, pstrInstrumentName), _
+                                 pstrExpiryDate, pstrStrikePrice, pstrOptionType, "", pstrToken)
+        End Function
+
+        ''' <summary>The series of the NSE equity market, an empty one first when asked.</summary>
+        Public Function GetDistinctSeries(ByVal pblnWithBlank As Boolean) As String()
+            Dim lintExchangeId As Integer = CInt(Constants.General.EX_NSE_VALUE)
+            Dim lintMarketId As Integer = CInt(Constants.General.MKT_EQUITY_VALUE)
+            Dim lobjFields As MyContractFieldName = Fields(lintExchangeId, lintMarketId)
+            Dim lstrSeries() As String = If(lobjFields Is Nothing, New String() {}, Distinct(lintExchangeId, lintMarketId, lobjFields.Series, lobjFields.Series))
+            Return If(pblnWithBlank, New String() {""}.Concat(lstrSeries).ToArray, lstrSeries)
+        End Function
+
+        ''' <summary>The scrip groups of an exchange and market: the masters hold none, so only the empty one when asked.</summary>
+        Public Function GetDistinctGroup(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pblnWithBlank As Boolean, _
+                                         ByVal pblnUnused As Boolean) As String()
+            Return If(pblnWithBlank, New String() {""}, New String() {})
+        End Function
+
+        ''' <summary>The SLB market types (MCF, MNF): the masters hold no such column, so only the empty one when asked.</summary>
+        Public Function GetDistinctSLB_MCF_MNF(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pblnWithBlank As Boolean) As String()
+            Return If(pblnWithBlank, New String() {""}, New String() {})
+        End Function
+
+        ''' <summary>The company names of a symbol.</summary>
+        Public Function GetScriptCompanyName(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrSymbol As String) As String()
+            Dim lobjFields As MyContractFieldName = Fields(pintExchangeId, pintMarketId)
+            If lobjFields Is Nothing Then Return New String() {}
+            Return Distinct(pintExchangeId, pintMarketId, lobjFields.Name, lobjFields.Name, lobjFields.Symbol, NullIfEmpty(pstrSymbol))
+        End Function
+
+        Public Function GetScriptRepoSymbols(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrOption As String) As String()
+            Return GetScriptSymbols(pintExchangeId, pintMarketId)
+        End Function
+
+        Public Function GetScriptRepoSettlementTypes(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrOption As String) As String()
+            Dim lobjFields As MyContractFieldName = Fields(pintExchangeId, pintMarketId)
+            If lobjFields Is Nothing Then Return New String() {}
+            Return Distinct(pintExchangeId, pintMarketId, lobjFields.Series, lobjFields.Series)
+        End Function
+
+        ''' <summary>The repo types: the masters hold no such column.</summary>
+        Public Function GetScriptRepoTypes(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer) As String()
+            Return New String() {}
+        End Function
+
+        ''' <summary>The repo tenures: the masters hold no such column.</summary>
+        Public Function GetScriptRepoTenures(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer) As String()
+            Return New String() {}
+        End Function
+
+        Public Function GetScriptRepoExpiryDates(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer) As String()
+            Return FetchScriptExpiryDates(CStr(pintExchangeId), CStr(pintMarketId))
         End Function
 
 #End Region

@@ -152,5 +152,15 @@ namespace Constants
         public static String SCREEN_OPTION_KEY = "SCREEN_OPTION_KEY";
         public static String SCREEN_SNAPQUOTE = "SCREEN_SNAPQUOTE";
         public static String SCREEN_UnsentOrder = "SCREEN_UnsentOrder";
+
+        /// <summary>
+        /// The market statistics screen: its request, the masters file it opens and the texts it
+        /// compares with.
+        /// </summary>
+        public const String GET_DATA_MARKET_STATISTICS = "GET_DATA_MARKET_STATISTICS";
+        public const String LITERAL_DATASOURCE = "Data Source=";
+        public const String LITERAL_LDBFILEEXT = ".db";
+        public const String LITERAL_PERIOD = ".";
+        public const String EMPTY_STRING = "";
     }
 }

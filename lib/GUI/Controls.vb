@@ -256,7 +256,7 @@ Namespace GUI
                 If lstrChoice IsNot Nothing Then Items.Add(lstrChoice)
             Next
             EndUpdate()
-            Text = lstrText
+            If Text <> lstrText Then Text = lstrText
         End Sub
     End Class
 

@@ -24,6 +24,8 @@ Public Class frmSecurityGroupDetails
     ''' This holds only the most recent server reply; every search, load, save and delete replaces
     ''' it.
     ''' </summary>
+    ''' <summary>General and SearchConstants, both imported, each hold an EMPTY_STRING.</summary>
+    Private Const EMPTY_STRING As String = Constants.General.EMPTY_STRING
     Dim mrecSecurityDetailsGroups As RecordSplitter.RecordHelper
     Dim mstrSecurityGroupAddEdit As String
     Dim mstrSecurityGroupName As String
@@ -348,8 +350,8 @@ Public Class frmSecurityGroupDetails
             CommonDialog.MyMessage.Show(MESSAGE_SELECT_ITEM_TO_BE_REMOVED, EMPTY_STRING, Me.Text, CustomDialogIcons.Information)
             Exit Sub
         End If
-        Dim lclsDialogResult As DialogResult = CommonDialog.MyMessage.Show(MESSAGE_REMOVE_ITEM, Me.MyText, DialogResults.Yes)
-        If (lclsDialogResult = DialogResult.Yes) Then
+        Dim lclsDialogResult As CustomDialogResults = CommonDialog.MyMessage.Show(MESSAGE_REMOVE_ITEM, Me.MyText, Me.Text, CustomDialogButtons.YesNo, CustomDialogIcons.Question)
+        If (lclsDialogResult = CustomDialogResults.Yes) Then
             For loopCounter As Integer = 0 To Me.lbxAssignedSecurities.SelectedItems.Count - 1
                 ' Removing an item also drops it from SelectedItems, so each pass takes whatever
                 ' is now first. The loop count is fixed when the loop starts and equals the number
@@ -371,8 +373,8 @@ Public Class frmSecurityGroupDetails
         'Check if any items in the Securities 
         If Me.lbxAssignedSecurities.Items.Count > 0 Then
             'Confirm all items are to be removed or not. If Yes then remove items
-            Dim lclsDialogResult As DialogResult = CommonDialog.MyMessage.Show(MESSAGE_CLEAR_SECURITY_GROUP, Me.MyText, DialogResults.Yes)
-            If lclsDialogResult = DialogResult.Yes Then
+            Dim lclsDialogResult As CustomDialogResults = CommonDialog.MyMessage.Show(MESSAGE_CLEAR_SECURITY_GROUP, Me.MyText, Me.Text, CustomDialogButtons.YesNo, CustomDialogIcons.Question)
+            If lclsDialogResult = CustomDialogResults.Yes Then
                 Me.lbxAssignedSecurities.Items.Clear()
             End If
         End If

@@ -64,15 +64,16 @@ namespace Constants
         public static string SERVLET_NAME_GET_ZALVITRO_Currency_CONTRACT_DETAILS = "GET_ZALVITRO_Currency_CONTRACT_DETAILS";
 
         /// <summary>
-        /// Names, codes and texts that the screens read from this class.
+        /// Names, codes and texts that the screens read from this class (the column titles of the
+        /// currency contract list among them).
         /// </summary>
-        public static int ColumnHeaders_SIZE_ExpiryDate = 100;
-        public static int ColumnHeaders_SIZE_ID = 100;
-        public static int ColumnHeaders_SIZE_InstrumentName = 100;
-        public static int ColumnHeaders_SIZE_OptionType = 100;
-        public static int ColumnHeaders_SIZE_Series = 100;
-        public static int ColumnHeaders_SIZE_SeriesName = 100;
-        public static int ColumnHeaders_SIZE_StrikePrice = 100;
+        public static string ColumnHeaders_SIZE_ExpiryDate = "Expiry Date";
+        public static string ColumnHeaders_SIZE_ID = "Id";
+        public static string ColumnHeaders_SIZE_InstrumentName = "Instrument Type";
+        public static string ColumnHeaders_SIZE_OptionType = "Option Style";
+        public static string ColumnHeaders_SIZE_Series = "Series";
+        public static string ColumnHeaders_SIZE_SeriesName = "Series Name";
+        public static string ColumnHeaders_SIZE_StrikePrice = "Strike Price";
         public static string ERROR_IN_DISPLAY_CONTRACT = "Error in display contract";
         public static string ERROR_IN_FETCH_CONTRACT = "Error in fetch contract";
         public static string ERROR_IN_FIND_CONTRACT = "Error in find contract";

@@ -14,6 +14,8 @@ Public Class ZALVITROContract
 #Region "Properties"
 
     Public Property ScriptID As Long
+    ''' <summary>The quantity above which the exchange freezes an order.</summary>
+    Public Property FreezeQty As String
 
     Public Property ProductType As String
 

@@ -280,7 +280,7 @@ Partial Public Class frmContractBSEEGR
                 ' This runs only when mLoadContracts returned True, so moDSHelper holds the record
                 ' just fetched. ROW_COLUMN_NAME and ROW_DATA_START tell the filler which rows of
                 ' that record to use.
-                Helpers.ControlFiller.FillControls(CType(mGetContainer(), Control).Controls, Constants.General.ROW_DATA_START, Constants.General.ROW_COLUMN_NAME, moDSHelper, Me)
+                Common.LoadControlValues(CType(mGetContainer(), Control).Controls, Constants.General.ROW_DATA_START, Constants.General.ROW_COLUMN_NAME, moDSHelper, Me)
             End If
         Catch exp As Exception
             Logger.WriteLog(Constants.Messages.COULD_NOT_LOAD_CONTRACT_DETAILS & exp.Message)

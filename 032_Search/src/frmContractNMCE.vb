@@ -26,9 +26,9 @@ Public Class frmContractNMCE
         mScriptMaster = Utilities.UtilitiesHelper.UtilityScript.GetInstance
         ctlExpiryDate.ExpiryDates = mScriptMaster.FetchScriptExpiryDates(Constants.General.EX_NMCE_VALUE, Constants.General.MKT_COMMODITIES_VALUE)
         txtSymbol.Choices = mScriptMaster.GetScriptSymbols(Constants.General.EX_NMCE_VALUE, Constants.General.MKT_COMMODITIES_VALUE)
-        UtilitiesModule.EnableControlCollection(tapNMCEContract.Controls, False)
+        Common.EnableControls(tapNMCEContract.Controls, False)
         btnGetSelectedContract.Enabled = False
-        UtilitiesModule.SetFormObject(Me, pnlFindContract, "Contract", 3, pnlAllControls, dockmanger)
+        Common.AddDockingContent(Me, pnlFindContract, "Contract", 3, pnlAllControls, dockmanger)
     End Sub
 
     Public Property Id() As Long
@@ -64,11 +64,11 @@ Public Class frmContractNMCE
     ''' Resets just the details tab; unlike ResetSearchPanel, the search fields are kept.
     ''' </summary>
     Private Sub ExpandSearchPanel()
-        UtilitiesModule.ResetControlCollection(tapNMCEContract.Controls)
+        Common.ClearAllControls(tapNMCEContract.Controls)
     End Sub
 
     Public Sub ResetSearchPanel()
-        UtilitiesModule.ResetControlCollection(tapNMCEContract.Controls)
+        Common.ClearAllControls(tapNMCEContract.Controls)
         txtSymbol.Text = ""
         txtSymbol.Choices = mScriptMaster.GetScriptSymbols(Constants.General.EX_NMCE_VALUE, Constants.General.MKT_COMMODITIES_VALUE)
         txtInstrumentName.Text = ""
@@ -134,7 +134,7 @@ Public Class frmContractNMCE
                     l_StrikePrice = pRSHelper.getFieldByName(i, Constants.NMCEContractBean.f_StrikePrice)
                     l_OptionStyle = pRSHelper.getFieldByName(i, Constants.NMCEContractBean.f_OptionStyle)
 
-                    Dim lvwItem As New lvwContract_NMCE(l_Id, l_SeriesCode, l_InstrumentType, l_ExpiryDate, l_StrikePrice, l_OptionStyle, l_Token)
+                    Dim lvwItem As New Common.ContractListViewItem(l_Id, l_SeriesCode, l_InstrumentType, l_ExpiryDate, l_StrikePrice, l_OptionStyle, l_Token)
                     lstContract.Items.Add(lvwItem)
                     lvwItem = Nothing
                 Next
@@ -152,12 +152,12 @@ Public Class frmContractNMCE
             If lstContract.SelectedItems.Count > 0 Then
                 tapNMCEContract.Enabled = True
                 ' MultiSelect is off, so this is the only selected item. The cast relies on the
-                ' list holding only lvwContract_NMCE items, which LoadDetailTabWithRecord adds.
-                Dim lvwItm As lvwContract_NMCE = lstContract.SelectedItems(0)
-                mlngContractId = lvwItm.lvwId
+                ' list holding only ContractListViewItem items, which LoadDetailTabWithRecord adds.
+                Dim lvwItm As Common.ContractListViewItem = lstContract.SelectedItems(0)
+                mlngContractId = lvwItm.ItemCode
 
                 If FetchNMCEConract() Then
-                    UtilitiesModule.LoadControlCollection(tapNMCEContract.Controls, Constants.General.ROW_DATA_START, Constants.General.ROW_COLUMN_NAME, mrhRSHelper, Me)
+                    Common.LoadControlValues(tapNMCEContract.Controls, Constants.General.ROW_DATA_START, Constants.General.ROW_COLUMN_NAME, mrhRSHelper, Me)
                 End If
 
             End If

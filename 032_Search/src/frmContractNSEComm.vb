@@ -1,6 +1,7 @@
 Imports System.Windows
 Imports Constants
 Imports CommonDialog
+Imports Common
 
 Public Class frmContractNSEComm
     Dim oRecHelper As RecordSplitter.RecordHelper
@@ -22,8 +23,8 @@ Public Class frmContractNSEComm
         ctlExpiryDate.ExpiryDates = mobjScript.FetchScriptExpiryDates(General.EX_NSE_VALUE, General.MKT_COMMODITIES_VALUE)
         txtNCCContractCode.Choices = mobjScript.GetScriptSymbols(CInt(General.EX_NSE_VALUE), CInt(General.MKT_COMMODITIES_VALUE), "", "", False, False, "", "")
         btnGetSelectedContract.Enabled = False
-        ClearContractTab(tabNSECOMMContract.Controls, False) ' to avoid the script detials past stuff
-        SetDockManager(Me, pnlFindContract, "Find", 3, pnlAllControls, dockmanger)
+        ClearAllControls(tabNSECOMMContract.Controls, False) ' to avoid the script detials past stuff
+        AddDockingContent(Me, pnlFindContract, "Find", 3, pnlAllControls, dockmanger)
     End Sub
 
     Public Property Id() As Long
@@ -40,11 +41,11 @@ Public Class frmContractNSEComm
     End Sub
 
     Private Sub ClearInstrumentDetailsTab()
-        ClearContractTab(Me.tabNSECOMMContract.Controls)
+        ClearAllControls(Me.tabNSECOMMContract.Controls)
     End Sub
 
     Public Sub ResetSearchPanel()
-        ClearContractTab(Me.tabNSECOMMContract.Controls)
+        ClearAllControls(Me.tabNSECOMMContract.Controls)
         Me.txtNCCContractCode.Text = ""
         Me.txtNCCContractCode.Choices = mobjScript.GetScriptSymbols(CInt(General.EX_NSE_VALUE), CInt(General.MKT_COMMODITIES_VALUE), "", "", False, False, "", "")
         Me.txtInstrumentName.Text = ""
@@ -84,7 +85,7 @@ Public Class frmContractNSEComm
                 GetContractDetails = False
             Else
                 ' Kept at form level because GetSelectedContractDetails passes it to
-                ' FillContractTab after this returns True.
+                ' LoadControlValues after this returns True.
                 oRecHelper = New RecordSplitter.RecordHelper(strResult)
                 Me.Cursor = Cursors.Default
                 GetContractDetails = True
@@ -110,7 +111,7 @@ Public Class frmContractNSEComm
                     strExpiryDate = pobjRecHelper.getFieldByName(intIndex, NSECommContractBean.f_ExpiryDate)
                     strStrikePrice = pobjRecHelper.getFieldByName(intIndex, NSECommContractBean.f_StrikePrice)
                     strOptionType = pobjRecHelper.getFieldByName(intIndex, NSECommContractBean.f_OptionType)
-                    lstContract.Items.Add(New ContractListItem(strId, strSymbol, strInstrument, strExpiryDate, strStrikePrice, strOptionType, strToken))
+                    lstContract.Items.Add(New ContractListViewItem(strId, strSymbol, strInstrument, strExpiryDate, strStrikePrice, strOptionType, strToken))
                 Next
             End If
             lstContract.ResumeLayout()
@@ -263,14 +264,14 @@ Public Class frmContractNSEComm
             End If
             If lstContract.SelectedItems.Count > 0 Then
                 tabNSECOMMContract.Enabled = True
-                Dim objItem As ContractListItem = CType(lstContract.SelectedItems(0), ContractListItem)
+                Dim objItem As ContractListViewItem = CType(lstContract.SelectedItems(0), ContractListViewItem)
                 ' CLng throws on a non-numeric id; the Catch below shows that as an error
                 ' message.
-                mlngContractId = CLng(objItem.GetId())
-                ' Details are fetched first because FillContractTab reads oRecHelper, which
+                mlngContractId = CLng(objItem.ItemCode)
+                ' Details are fetched first because LoadControlValues reads oRecHelper, which
                 ' GetContractDetails sets.
                 If GetContractDetails() Then
-                    FillContractTab(tabNSECOMMContract.Controls, General.ROW_DATA_START, General.ROW_COLUMN_NAME, oRecHelper, Me)
+                    LoadControlValues(tabNSECOMMContract.Controls, General.ROW_DATA_START, General.ROW_COLUMN_NAME, oRecHelper, Me)
                 End If
             End If
         Catch ex As Exception

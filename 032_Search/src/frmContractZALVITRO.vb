@@ -33,7 +33,7 @@ Public Class frmContractZALVITRO
         txtSymbol.Choices = m_objScriptUtilities.GetScriptSymbols(Constants.General.EX_ZALVITRO_VALUE, Constants.General.MKT_DERIVATIVE_VALUE, cstrEmpty, cstrEmpty, False, False, cstrEmpty, cstrEmpty)
 
         Dim oControls = tapZALVITROContract.Controls
-        UtilityControls.DisableControls(oControls, False)
+        Common.EnableControls(oControls, False)
 
         btnGetSelectedContract.Enabled = False
 
@@ -41,7 +41,7 @@ Public Class frmContractZALVITRO
         strExchValue = m_objEMSUtilities.GetExchangeString(Constants.General.EX_ZALVITRO_VALUE)
         tapZALVITROContract.Text = strExchValue & cstrSpace & StaticStore.cstrContract
 
-        MapControlPropertydirect(Me, pnlFindContract, strExchValue & cstrSpace & cControlProperty, 3, pnlAllControls, dockmanger)
+        Common.AddDockingContent(Me, pnlFindContract, strExchValue & cstrSpace & cControlProperty, 3, pnlAllControls, dockmanger)
 
     End Sub
     ''' <summary>
@@ -77,7 +77,7 @@ Public Class frmContractZALVITRO
     End Sub
     Private Sub ClearContractControls()
         Dim oControl As Control.ControlCollection = tapZALVITROContract.Controls
-        ClearControls(oControl)
+        Common.ClearControls(oControl)
     End Sub
     Private Function FetchData() As Boolean
         Dim faultCode As String
@@ -138,7 +138,7 @@ Public Class frmContractZALVITRO
                     strOptionStyle = pobjRecordHelper.getFieldByName(iRowIndex, Constants.ZALVITROContractBean.f_OptionStyle)
                     ' The constructor takes series code before instrument type and token last,
                     ' which is not the order the fields are read in.
-                    lstContract.Items.Add(New ZALVITROContractItem(lngId, strSeriesCode, strInstrumentType, strExpiryDate, strStrikePrice, strOptionStyle, strToken))
+                    lstContract.Items.Add(New Common.ContractListViewItem(lngId, strSeriesCode, strInstrumentType, strExpiryDate, strStrikePrice, strOptionStyle, strToken))
                 Next
             End If
             lstContract.ResumeLayout()
@@ -154,14 +154,14 @@ Public Class frmContractZALVITRO
             If lstContract.SelectedItems.Count > 0 Then
                 ' The detail tab is enabled only once a row is selected.
                 tapZALVITROContract.Enabled = True
-                Dim objItem As ZALVITROContractItem = lstContract.SelectedItems(0)
-                m_lngId = objItem.Id
+                Dim objItem As Common.ContractListViewItem = lstContract.SelectedItems(0)
+                m_lngId = objItem.ItemCode
                 If FetchData() Then
-                    FetchErrorMessageTags(tapZALVITROContract.Controls, Constants.General.ROW_DATA_START, Constants.General.ROW_COLUMN_NAME, m_objRecordHelper, Me)
+                    Common.LoadControlValues(tapZALVITROContract.Controls, Constants.General.ROW_DATA_START, Constants.General.ROW_COLUMN_NAME, m_objRecordHelper, Me)
                     Dim objZALVITROContract As ZALVITROContract
                     ' Freeze quantity comes from GetScript, not from the detail response. When no
                     ' script is found, the box keeps its previous text.
-                    objZALVITROContract = m_objScriptUtilities.GetScript(Constants.General.EX_ZALVITRO_VALUE, objItem.Id, Constants.General.MKT_DERIVATIVE_VALUE)
+                    objZALVITROContract = m_objScriptUtilities.GetScript(Constants.General.EX_ZALVITRO_VALUE, objItem.ItemCode, Constants.General.MKT_DERIVATIVE_VALUE)
                     If Not objZALVITROContract Is Nothing Then
                         txtFreezeQuantity.Text = objZALVITROContract.FreezeQty
                     End If

@@ -1,5 +1,6 @@
 Imports CommonDialog
 Imports Infrastructure
+Imports Common
 
 Public Class frmContractZALVITROCurrency
     Inherits GUI.cmpForm
@@ -34,7 +35,7 @@ Public Class frmContractZALVITROCurrency
         ctlExpiryDate.ExpiryDates = mobjScript.FetchScriptExpiryDates(mobjEMS.GetExchangeId(Exchange), Constants.General.MKT_CURRENCY_VALUE)
         txtSymbol.Choices = mobjScript.GetScriptSymbols(mobjEMS.GetExchangeId(Exchange), Constants.General.MKT_CURRENCY_VALUE)
         Dim pnlRightPanel As Control.ControlCollection = Me.tabZALVITROCurrencyContract.Controls
-        UtilClearGroupBox(pnlRightPanel, False)
+        ClearAllControls(pnlRightPanel, False)
 
         ' This stays disabled until a search reaches the server without an error flag.
         btnGetSelectedContract.Enabled = False
@@ -46,7 +47,7 @@ Public Class frmContractZALVITROCurrency
         strExchange = mobjEMS.GetExchangeString(mobjEMS.GetExchangeId(Exchange))
         tabZALVITROCurrencyContract.Text = strExchange & " CR Contract"
 
-        GetDockContent(Me, pnlFindContract, strExchange.ToUpper() & " CR Futures", 3, pnlAllControls, dockmanger)
+        AddDockingContent(Me, pnlFindContract, strExchange.ToUpper() & " CR Futures", 3, pnlAllControls, dockmanger)
 
     End Sub
 
@@ -90,14 +91,14 @@ Public Class frmContractZALVITROCurrency
 
     Private Sub ResetRightPanel()
         Dim pnlRightPanel As Control.ControlCollection = Me.tabZALVITROCurrencyContract.Controls
-        UtilClearGroupBox(pnlRightPanel)
+        ClearAllControls(pnlRightPanel)
     End Sub
 
     Public Sub ResetSearchPanel()
         'Clear all controls in the panel
 
         Dim pnlLeftPanel As Control.ControlCollection = Me.tabZALVITROCurrencyContract.Controls
-        UtilClearGroupBox(pnlLeftPanel)
+        ClearAllControls(pnlLeftPanel)
 
 
         txtSymbol.Text = Constants.General.EMPTY_STRING
@@ -195,7 +196,7 @@ Public Class frmContractZALVITROCurrency
                     strStrikePrice = lpobjRecordHelper.getFieldByName(lngCount, Constants.ZALVITROCurrencyContractBean.f_StrikePrice)
                     strOptionStyle = lpobjRecordHelper.getFieldByName(lngCount, Constants.ZALVITROCurrencyContractBean.f_OptionStyle)
 
-                    Me.lstContract.Items.Add(New clsListviewitem(strID, strSeriesName, strInstrumentType, strExpiryDate, strStrikePrice, strOptionStyle, strToken))
+                    Me.lstContract.Items.Add(New ContractListViewItem(strID, strSeriesName, strInstrumentType, strExpiryDate, strStrikePrice, strOptionStyle, strToken))
                 Next lngCount
 
 
@@ -216,14 +217,14 @@ Public Class frmContractZALVITROCurrency
             If Me.lstContract.SelectedItems.Count > 0 Then
                 Me.tabZALVITROCurrencyContract.Enabled = True
 
-                Dim lvItem As clsListviewitem = CType(Me.lstContract.SelectedItems.Item(0), clsListviewitem)
-                ' The selected row's m_Id becomes the ID that FetchContractDetails reads.
-                mlngLatestContractID = lvItem.m_Id
+                Dim lvItem As ContractListViewItem = CType(Me.lstContract.SelectedItems.Item(0), ContractListViewItem)
+                ' The selected row's code becomes the ID that FetchContractDetails reads.
+                mlngLatestContractID = lvItem.ItemCode
                 If FetchContractDetails() = True Then
 
                     Dim pnlRightPanel As Control.ControlCollection = Me.tabZALVITROCurrencyContract.Controls
                     'Method for putting data on controls
-                    UtilPutFieldValuesOnControls(pnlRightPanel, Constants.General.ROW_DATA_START, Constants.General.ROW_COLUMN_NAME, mobjRecordHelper, Me)
+                    LoadControlValues(pnlRightPanel, Constants.General.ROW_DATA_START, Constants.General.ROW_COLUMN_NAME, mobjRecordHelper, Me)
 
                 End If
             End If

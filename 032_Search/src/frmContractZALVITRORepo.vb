@@ -9,6 +9,7 @@ Imports DataForStocks
 Imports RecordSplitter
 Imports ContractSelector.SearchConstants
 Imports ContractSelector.SearchMessages
+Imports Common
 
 #End Region
 
@@ -92,7 +93,7 @@ Public Class frmContractZALVITRORepo
 
         tapZALVITRORepoContract.Text = strNewText + CONTRACT
 
-        Common.SetDockManager(Me, pnlFindContract, strNewText + TBL_COPY, 3, pnlAllControls, dockmanger)
+        Common.AddDockingContent(Me, pnlFindContract, strNewText + TBL_COPY, 3, pnlAllControls, dockmanger)
         dockmanger.HideAllContents()
 
     End Sub
@@ -269,7 +270,7 @@ Public Class frmContractZALVITRORepo
 
                 If Me.IsRecordExists() Then
 
-                    FillControlsFromRecord(tapZALVITRORepoContract.Controls, General.ROW_DATA_START, General.ROW_COLUMN_NAME, m_objRecord, Me)
+                    LoadControlValues(tapZALVITRORepoContract.Controls, General.ROW_DATA_START, General.ROW_COLUMN_NAME, m_objRecord, Me)
 
                 End If
 

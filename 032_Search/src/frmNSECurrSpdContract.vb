@@ -52,8 +52,8 @@ Public Class frmNSECurrSpdContract
                                                   Constants.General.MKT_CURRENCY_VALUE, "", "", False, False, "", "")
 
         ' The detail fields stay read-only until a contract is loaded.
-        FormUtilities.EnableControls(tapNSEContract.Controls, False)
-        FormUtilities.SetDockingContents(Me, pnlFindContract, "Search Contract", 3, pnlAllControls, DockManger)
+        Common.EnableControls(tapNSEContract.Controls, False)
+        Common.AddDockingContent(Me, pnlFindContract, "Search Contract", 3, pnlAllControls, DockManger)
 
 
     End Sub
@@ -89,13 +89,13 @@ Public Class frmNSECurrSpdContract
 
         btnGetSelectedContract.Enabled = False
 
-        FormUtilities.EnableControls(tapNSEContract.Controls, False)
+        Common.EnableControls(tapNSEContract.Controls, False)
         UtilityKeyEvents.MapSpecialKeyPressEvent(Me.Controls)
     End Sub
 
     Private Sub DisableControls()
 
-        FormUtilities.DisablePanel(tapNSEContract.Controls)
+        Common.EnableControls(tapNSEContract.Controls, False)
 
     End Sub
 
@@ -195,7 +195,7 @@ Public Class frmNSECurrSpdContract
 
         Try
 
-            ' Columns are rebuilt on every search. Their order must match the CustomListViewItem
+            ' Columns are rebuilt on every search. Their order must match the ContractListViewItem
             ' arguments below.
             InitialiseList()
 
@@ -215,7 +215,7 @@ Public Class frmNSECurrSpdContract
                     _StrikePrice = rcdHlp.getFieldByName(textRows, Constants.NSEContractBean.f_StrikePrice)
                     _OptionType = rcdHlp.getFieldByName(textRows, Constants.NSEContractBean.f_OptionType)
 
-                    lstContract.Items.Add(New CustomListViewItem(_ID, _Symbol, _InstrumentType, _ExpiryDate, _
+                    lstContract.Items.Add(New Common.ContractListViewItem(_ID, _Symbol, _InstrumentType, _ExpiryDate, _
                                                             _StrikePrice, _OptionType, _Token))
 
                 Next textRows
@@ -236,7 +236,7 @@ Public Class frmNSECurrSpdContract
 
     Private Sub btnGetSelectedContract_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGetSelectedContract.Click
 
-        Dim objList As CustomListViewItem
+        Dim objList As Common.ContractListViewItem
 
         Try
             If lstContract.SelectedItems.Count = 0 Then
@@ -247,11 +247,11 @@ Public Class frmNSECurrSpdContract
 
                 ' The detail tab starts disabled and is enabled only here, once a row is chosen.
                 tapNSEContract.Enabled = True
-                objList = CType(lstContract.SelectedItems.Item(0), CustomListViewItem)
+                objList = CType(lstContract.SelectedItems.Item(0), Common.ContractListViewItem)
                 ' The hidden id column becomes the f_SPId value sent by GetInstrumentDetails.
-                _lngNSECurrSpdContractID = CLng(objList.Id)
+                _lngNSECurrSpdContractID = CLng(objList.ItemCode)
                 If GetInstrumentDetails() Then
-                    FormUtilities.SetControlsWithinFormContents(tapNSEContract.Controls, Constants.General.ROW_DATA_START, Constants.General.ROW_COLUMN_NAME, m_RcdHlpNSECurrSpdContracts, Me)
+                    Common.LoadControlValues(tapNSEContract.Controls, Constants.General.ROW_DATA_START, Constants.General.ROW_COLUMN_NAME, m_RcdHlpNSECurrSpdContracts, Me)
                 End If
 
             End If
@@ -429,7 +429,7 @@ Public Class frmNSECurrSpdContract
             _lngNSECurrSpdContractID = plngToken
 
             If GetInstrumentDetails() Then
-                FormUtilities.SetControlsWithinFormContents(tapNSEContract.Controls, Constants.General.ROW_DATA_START, Constants.General.ROW_COLUMN_NAME, m_RcdHlpNSECurrSpdContracts, Me)
+                Common.LoadControlValues(tapNSEContract.Controls, Constants.General.ROW_DATA_START, Constants.General.ROW_COLUMN_NAME, m_RcdHlpNSECurrSpdContracts, Me)
             End If
         Catch ex As Exception
 

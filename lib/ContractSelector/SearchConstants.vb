@@ -20,6 +20,8 @@ Namespace ContractSelector
         Public Const COLUMN_ISSURER_IDENTIFIER As String = "Issuer"
         Public Const COLUMNSERIES As String = "Series"
         Public Const COLUMN_TOKEN As String = "Token"
+        ''' <summary>Characters 2 to 5 of a reply that reports an exception.</summary>
+        Public Const EXCEPTION As String = "EXCE"
     End Class
 
     ''' <summary>The messages the contract search screens show and log.</summary>

@@ -73,6 +73,8 @@ Namespace GUI
         Public Property IS_MWLinked As Boolean
         ''' <summary>True when the form docks its filter panel through dockmanger.</summary>
         Public Property IS_DockObjReq As Boolean
+        ''' <summary>True when the form is one of the search screens.</summary>
+        Public Property is_SearchForm As Boolean
         ''' <summary>True lets the form save its place when FormDetails.SaveWindowsLocationAndSize is on.</summary>
         Public Property AllowWinStateSave As Boolean
         ''' <summary>The window that hosts this form among several; Nothing when it stands alone.</summary>

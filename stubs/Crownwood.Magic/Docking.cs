@@ -69,5 +69,9 @@ namespace Crownwood.Magic.Docking
             if (control.Parent != Container) Container.Controls.Add(control);
             if (InnerControl != null) { InnerControl.Dock = DockStyle.Fill; InnerControl.BringToFront(); }
         }
+
+        /// <summary>Shows, or hides, the controls of every content.</summary>
+        public void ShowAllContents() { foreach (Content content in Contents) if (content.Control != null) content.Control.Visible = true; }
+        public void HideAllContents() { foreach (Content content in Contents) if (content.Control != null) content.Control.Visible = false; }
     }
 }

@@ -82,6 +82,12 @@ Friend Module clsCommon
         Next
     End Sub
 
+
+    ''' <summary>Clears the controls, then enables or disables them.</summary>
+    Public Sub ClearAllControls(ByRef pobjControls As Control.ControlCollection, Optional ByVal pblnEnable As Boolean = True)
+        ClearControls(pobjControls)
+        EnableControls(pobjControls, pblnEnable)
+    End Sub
     <System.Diagnostics.CodeAnalysis.SuppressMessage("Microsoft.Performance", "CA1811:AvoidUncalledPrivateCode")> _
     Public Sub SetDateTimePickerValue(ByRef pobjControl As DateTimePicker, ByVal pstrValue As String)
 
@@ -113,6 +119,7 @@ Friend Module clsCommon
    Public Sub AddDockingContent(ByRef pConatainForm As ContainerControl, ByRef m_pnlSearch As GUI.cmpPanel, ByVal StrContent As String, ByVal IntState As Integer, ByRef m_pnlLogPanel As GUI.cmpPanel, ByRef DockingManager As Crownwood.Magic.Docking.DockingManager)
         Try
             ReadThemeSettings()
+            If DockingManager Is Nothing Then DockingManager = New Crownwood.Magic.Docking.DockingManager(pConatainForm)
             If Not DockingManager Is Nothing Then
                 If Not m_pnlLogPanel Is Nothing Then
                     DockingManager.InnerControl = m_pnlLogPanel

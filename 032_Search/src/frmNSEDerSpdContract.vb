@@ -45,9 +45,9 @@ Public Class frmNSEDerSpdContract : Inherits GUI.cmpForm
 
         Me.ctlExpiryDate.ExpiryDates = mobjScript.FetchScriptExpiryDates(Constants.General.EX_NSE_VALUE, Constants.General.MKT_DERIVATIVE_VALUE)
         Me.txtSymbol.Choices = mobjScript.GetScriptSymbols(CInt(Constants.General.EX_NSE_VALUE), 200, My.Resources.StringTable.NoValue(), My.Resources.StringTable.NoValue(), False, False, My.Resources.StringTable.NoValue(), My.Resources.StringTable.NoValue())
-        Utilities.UtilityControl.DisableAllControls(tapNSEContract.Controls, False)
+        Common.EnableControls(tapNSEContract.Controls, False)
 
-        Utilities.UtilityControl.AssignAllControls(Me, pnlFindContract, My.Resources.StringTable.AssignControlsText(), 3, pnlAllControls, dockmanger)
+        Common.AddDockingContent(Me, pnlFindContract, My.Resources.StringTable.AssignControlsText(), 3, pnlAllControls, dockmanger)
     End Sub
 
 #End Region
@@ -74,12 +74,12 @@ Public Class frmNSEDerSpdContract : Inherits GUI.cmpForm
         btnGetSelectedContract.Enabled = False
         ' The detail fields start disabled; btnGetSelectedContract enables the tab page when a
         ' contract is chosen.
-        Utilities.UtilityControl.DisableAllControls(tapNSEContract.Controls, False)
+        Common.EnableControls(tapNSEContract.Controls, False)
         Utilities.UtilityKeyEvents.MapSpecialKeyPressEvent(Me.Controls)
     End Sub
 
     Private Sub ClearAllControls()
-        Utilities.UtilityControl.ClearAllControls(tapNSEContract.Controls)
+        Common.ClearAllControls(tapNSEContract.Controls)
     End Sub
 
     Public Sub ResetSearchPanel()
@@ -160,7 +160,7 @@ Public Class frmNSEDerSpdContract : Inherits GUI.cmpForm
                     strExpiryDate = pobjContracts.getFieldByName(i, Constants.NSEContractBean.f_ExpiryDate)
                     strPrice = pobjContracts.getFieldByName(i, Constants.NSEContractBean.f_StrikePrice)
                     strOptionType = pobjContracts.getFieldByName(i, Constants.NSEContractBean.f_OptionType)
-                    lstContract.Items.Add(New Utilities.UtilityControl.clsListViewItem(strIdentifier, strSymbol, strInstrumentType, strExpiryDate, strPrice, strOptionType, strToken))
+                    lstContract.Items.Add(New Common.ContractListViewItem(strIdentifier, strSymbol, strInstrumentType, strExpiryDate, strPrice, strOptionType, strToken))
                 Next
             End If
             lstContract.ResumeLayout()
@@ -182,11 +182,11 @@ Public Class frmNSEDerSpdContract : Inherits GUI.cmpForm
             If lstContract.SelectedItems.Count > 0 Then
                 tapNSEContract.Enabled = True
                 ' MultiSelect is off, so item 0 is the only selection. The cast relies on
-                ' FillContractList adding only clsListViewItem rows.
-                Dim objContract As Utilities.UtilityControl.clsListViewItem = CType(lstContract.SelectedItems(0), Utilities.UtilityControl.clsListViewItem)
-                mlngIdentifier = CLng(objContract.Id())
+                ' FillContractList adding only ContractListViewItem rows.
+                Dim objContract As Common.ContractListViewItem = CType(lstContract.SelectedItems(0), Common.ContractListViewItem)
+                mlngIdentifier = CLng(objContract.ItemCode)
                 If SearchSPDForthComingContracts() Then
-                    Utilities.UtilityControl.FillAllControls(tapNSEContract.Controls, Constants.General.ROW_DATA_START, Constants.General.ROW_COLUMN_NAME, recFISEDerivative, Me)
+                    Common.LoadControlValues(tapNSEContract.Controls, Constants.General.ROW_DATA_START, Constants.General.ROW_COLUMN_NAME, recFISEDerivative, Me)
                 End If
             End If
         Catch ex As Exception
@@ -336,7 +336,7 @@ Public Class frmNSEDerSpdContract : Inherits GUI.cmpForm
 
             'get the data from the server
             If SearchSPDForthComingContracts() Then
-                Utilities.UtilityControl.FillAllControls(tapNSEContract.Controls, Constants.General.ROW_DATA_START, Constants.General.ROW_COLUMN_NAME, recFISEDerivative, Me)
+                Common.LoadControlValues(tapNSEContract.Controls, Constants.General.ROW_DATA_START, Constants.General.ROW_COLUMN_NAME, recFISEDerivative, Me)
             End If
 
         Catch ex As Exception

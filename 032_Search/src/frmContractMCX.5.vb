@@ -34,10 +34,10 @@ Partial Public Class frmContractMCX
         cmbScriptName.Choices = objUtil.GetScriptSymbols(EX_MCX_VALUE, MKT_COMMODITIES_VALUE, "", "", False, False, "", "")
 
         btnExerciseOption.Enabled = False
-        Utilities.UtilityControls.ResetControls(pnlSearchCriteria.Controls, False)
+        Common.ClearAllControls(pnlSearchCriteria.Controls, False)
 
         ' Code for updating the status strip
-        Utilities.UtilityControls.LoadStatusBar(Me, stsSearch, "", 3, _
+        Common.AddDockingContent(Me, stsSearch, "", 3, _
             statusDockPanel, dockmanger)
     End Sub
 #Region " Properties "
@@ -58,11 +58,11 @@ Partial Public Class frmContractMCX
     End Sub
 
     Private Sub FnResetForm()
-        Utilities.UtilityControls.ResetControls(pnlSearchCriteria.Controls)
+        Common.ClearAllControls(pnlSearchCriteria.Controls)
     End Sub
 
     Public Sub ResetSearchPanel()
-        Utilities.UtilityControls.ResetControls(pnlSearchCriteria.Controls)
+        Common.ClearAllControls(pnlSearchCriteria.Controls)
         cmbScriptName.Text = ""
         cmbScriptName.Choices = objUtil.GetScriptSymbols(EX_MCX_VALUE, MKT_COMMODITIES_VALUE, "", "", False, False, "", "")
         txtInstrumentName.Text = ""
@@ -141,7 +141,7 @@ Partial Public Class frmContractMCX
                     strExpiryDate = paramRecordHelper.getFieldByName(intCount, f_ExpiryDate)
                     strStrikePrice = paramRecordHelper.getFieldByName(intCount, f_StrikePrice)
                     strOptionType = paramRecordHelper.getFieldByName(intCount, f_OptionType)
-                    lvwContracts.Items.Add(New ListViewContract(strContractID, strContractCode, strContractName, strExpiryDate, strStrikePrice, strOptionType, strToken))
+                    lvwContracts.Items.Add(New Common.ContractListViewItem(strContractID, strContractCode, strContractName, strExpiryDate, strStrikePrice, strOptionType, strToken))
                 Next
             End If
             lvwContracts.ResumeLayout()
@@ -152,7 +152,7 @@ Partial Public Class frmContractMCX
         End Try
     End Sub
 
-    Private Sub btnExerciseOption_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnExerciseOption_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExerciseOption.Click
         GetSelectedContractDetails()
     End Sub
 
@@ -318,14 +318,14 @@ Partial Public Class frmContractMCX
             If lvwContracts.SelectedItems.Count > 0 Then
                 pnlSearchCriteria.Enabled = True
 
-                Dim objNewItem As ListViewContract
+                Dim objNewItem As Common.ContractListViewItem
                 objNewItem = lvwContracts.SelectedItems(0)
                 ' The id is stored before getDetailsFromServer is called, because that function
                 ' reads mlngContractId.
-                mlngContractId = objNewItem.ID
+                mlngContractId = objNewItem.ItemCode
 
                 If getDetailsFromServer() = True Then
-                    Utilities.UtilityControls.PopulateControls(pnlSearchCriteria.Controls, ROW_DATA_START, _
+                    Common.LoadControlValues(pnlSearchCriteria.Controls, ROW_DATA_START, _
                                                                  ROW_COLUMN_NAME, mobjRecordHelper, Me)
                 End If
             End If

@@ -38,7 +38,7 @@ Partial Class frmContractMCX
     Friend WithEvents txtMinimumPriceFluctuation As GUI.cmpTextbox
     Friend WithEvents txtInstrumentToken As GUI.cmpTextbox
     Friend WithEvents txtInstrumentName As GUI.cmpTextbox
-    Friend WithEvents cmpTabPage2 As GUI.cmpTabPage
+    Friend WithEvents cmpTabPage2 As GUI.cmpTabControl
     Friend WithEvents txtFaceValue As GUI.cmpTextbox
     Friend WithEvents txtLotSize As GUI.cmpTextbox
     Friend WithEvents lblTypeofMargin As GUI.cmpLabel

@@ -6,6 +6,9 @@ Imports CommonDialog
 Imports Infrastructure
 Imports RecordSplitter
 Imports Utilities.UtilitiesHelper
+Imports Constants.General
+Imports Constants.MCXCurrencyContractBean
+Imports Common
 
 Partial Public Class frmContractMCXCurrency
 	Inherits cmpForm
@@ -35,8 +38,8 @@ Partial Public Class frmContractMCXCurrency
 		CmbSymbolCode.Choices = objUtilityScript.GetScriptSymbols(EX_MCX_VALUE, MKT_CURRENCY_VALUE, STRING_VALUE, STRING_VALUE, False, False, STRING_VALUE, STRING_VALUE)
 		btnAdd.Enabled = False
 		Dim oConts As Control.ControlCollection = tabSearchPanel.Controls
-		MapSpecialKeyPressEvent(oConts, False)
-		DockManager(Me, pnlTop, MKT_FNO_CURRENCY_TOP_FILLER_HEIGHT, 3, pnlTopFiller, dockmanger)
+		ClearAllControls(oConts, False)
+		AddDockingContent(Me, pnlTop, MKT_FNO_CURRENCY_TOP_FILLER_HEIGHT, 3, pnlTopFiller, dockmanger)
 	End Sub
 
 #Region "Properties"
@@ -60,13 +63,13 @@ Partial Public Class frmContractMCXCurrency
 	Private Sub ClearSearchPanelView()
 		Dim oConts As Windows.Forms.Control.ControlCollection
 		oConts = tabSearchPanel.Controls
-		MapSpecialKeyPressEvent(oConts)
+		ClearAllControls(oConts)
 	End Sub
 
 	Public Sub ResetSearchPanel()
 		Dim objControls As Windows.Forms.Control.ControlCollection
 		objControls = tabSearchPanel.Controls
-		MapSpecialKeyPressEvent(objControls)
+		ClearAllControls(objControls)
 		CmbSymbolCode.Text = STRING_VALUE
 		CmbSymbolCode.Choices = objUtilityScript.GetScriptSymbols(EX_MCX_VALUE, MKT_CURRENCY_VALUE, STRING_VALUE, STRING_VALUE, False, False, STRING_VALUE, STRING_VALUE)
 		txtInstrumentType.Text = STRING_VALUE
@@ -167,7 +170,7 @@ Partial Public Class frmContractMCXCurrency
 		FillListView()
 	End Sub
 
-	Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
 		GetSelectedContractDetails()
 	End Sub
 
@@ -324,13 +327,13 @@ Partial Public Class frmContractMCXCurrency
 				Dim objContractListViewItem As ContractListViewItem = CType(tabContractDetails.SelectedItems(0), ContractListViewItem)
 				' The field must be set before GetContractDetails, which reads it and returns
 				' False when it is not positive.
-				lngContractId = CType(objContractListViewItem.ID, Long)
+				lngContractId = CType(objContractListViewItem.ItemCode, Long)
 				If GetContractDetails() Then
 					Dim objControls As Control.ControlCollection
 					objControls = tabSearchPanel.Controls
 					' Fills the panel controls from data row ROW_DATA_START, matching them to the
 					' names in row ROW_COLUMN_NAME.
-					MapTextBoxes(objControls, ROW_DATA_START, ROW_COLUMN_NAME, mRecordHelper, Me)
+					LoadControlValues(objControls, ROW_DATA_START, ROW_COLUMN_NAME, mRecordHelper, Me)
 				End If
 			End If
 

@@ -1,4 +1,4 @@
-Imports ContractSelector
+Imports Common
 Imports RecordSplitter
 
 Imports DataForStocks
@@ -50,9 +50,9 @@ Partial Public Class frmContractZALVITROComm
         ' The results tab stays disabled until a search returns data.
         tpgResult.Enabled = False
 
-        ClearControls(tpgDetails.Controls, False)
+        ClearAllControls(tpgDetails.Controls, False)
 
-        ShowClosePanels(Me, pnlMain, txttitleText, 3, TitleStrip, dockmanger)
+        AddDockingContent(Me, pnlMain, txttitleText, 3, TitleStrip, dockmanger)
     End Sub
 
     ''' <summary>
@@ -147,7 +147,7 @@ Partial Public Class frmContractZALVITROComm
                     strExpiryDate = prcd.getFieldByName(iCtrl, ZALVITROCommContractBean.f_ExpiryDate)
                     strStrikePrice = prcd.getFieldByName(iCtrl, ZALVITROCommContractBean.f_StrikePrice)
                     strOptionType = prcd.getFieldByName(iCtrl, ZALVITROCommContractBean.f_OptionType)
-                    lsvContracts.Items.Add(New ListViewContract(strId, strContractCode, strInstrument, strExpiryDate, strStrikePrice, strOptionType, strToken))
+                    lsvContracts.Items.Add(New ContractListViewItem(strId, strContractCode, strInstrument, strExpiryDate, strStrikePrice, strOptionType, strToken))
                 Next
             End If
 
@@ -160,7 +160,7 @@ Partial Public Class frmContractZALVITROComm
     End Sub
 
 #Region "CONTRACT SEARCH PANEL"
-    Private Sub cmdGetInfo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdGetInfo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdGetInfo.Click
         GetSelectedContractDetails()
     End Sub
 
@@ -328,12 +328,12 @@ Partial Public Class frmContractZALVITROComm
                 ' The details tab is enabled before the fetch. If the fetch fails, its controls
                 ' keep their earlier values.
                 tpgDetails.Enabled = True
-                Dim objContract As ListViewContract = lsvContracts.SelectedItems(0)
-                mlngID = objContract.ID
+                Dim objContract As ContractListViewItem = lsvContracts.SelectedItems(0)
+                mlngID = objContract.ItemCode
                 If FetchCommContractDetails() Then
                     ' Fills the details tab from rcdComm, taking field names from ROW_COLUMN_NAME
                     ' and values from ROW_DATA_START.
-                    FillControlsFromRecord(tpgDetails.Controls, General.ROW_DATA_START, General.ROW_COLUMN_NAME, rcdComm, Me)
+                    LoadControlValues(tpgDetails.Controls, General.ROW_DATA_START, General.ROW_COLUMN_NAME, rcdComm, Me)
                 End If
 
             End If

@@ -7,9 +7,87 @@ Namespace My.Resources
     <Global.Microsoft.VisualBasic.HideModuleNameAttribute()>
     Friend Module Resources
 
+        Friend ReadOnly Property COLUMN_CONTRACTCODE() As String
+            Get
+                Return "COLUMN_CONTRACTCODE"
+            End Get
+        End Property
+
+        Friend ReadOnly Property COLUMN_CONTRACTID() As String
+            Get
+                Return "COLUMN_CONTRACTID"
+            End Get
+        End Property
+
+        Friend ReadOnly Property COLUMN_EXPIRY_DATE() As String
+            Get
+                Return "COLUMN_EXPIRY_DATE"
+            End Get
+        End Property
+
+        Friend ReadOnly Property COLUMN_INSTRUMENT_NAME() As String
+            Get
+                Return "COLUMN_INSTRUMENT_NAME"
+            End Get
+        End Property
+
+        Friend ReadOnly Property COLUMN_OPTION_TYPE() As String
+            Get
+                Return "COLUMN_OPTION_TYPE"
+            End Get
+        End Property
+
+        Friend ReadOnly Property COLUMN_STRIKE_PRICE() As String
+            Get
+                Return "COLUMN_STRIKE_PRICE"
+            End Get
+        End Property
+
+        Friend ReadOnly Property COLUMN_TOKEN() As String
+            Get
+                Return "COLUMN_TOKEN"
+            End Get
+        End Property
+
+        Friend ReadOnly Property ERR_CONTRACT() As String
+            Get
+                Return "ERR_CONTRACT"
+            End Get
+        End Property
+
+        Friend ReadOnly Property ERR_SHOW_CONTRACTS() As String
+            Get
+                Return "ERR_SHOW_CONTRACTS"
+            End Get
+        End Property
+
+        Friend ReadOnly Property ERR_SHOW_CONTRACTS_LIST() As String
+            Get
+                Return "ERR_SHOW_CONTRACTS_LIST"
+            End Get
+        End Property
+
+        Friend ReadOnly Property ERROR_FOR_CONT_SORT() As String
+            Get
+                Return "ERROR_FOR_CONT_SORT"
+            End Get
+        End Property
+
         Friend ReadOnly Property Log_DisplayContracts() As String
             Get
                 Return "Log_DisplayContracts"
+            End Get
+        End Property
+
+        Friend ReadOnly Property LOG_ERROR_CONTRACT_SEARCH() As String
+            Get
+                Return "LOG_ERROR_CONTRACT_SEARCH"
+            End Get
+        End Property
+
+        Friend ReadOnly Property LOG_ERROR_GET_COMM_CONTID() As String
+            Get
+                Return "LOG_ERROR_GET_COMM_CONTID"
             End Get
         End Property
 
@@ -43,9 +121,21 @@ Namespace My.Resources
             End Get
         End Property
 
+        Friend ReadOnly Property MSG_INPUT_SYMBOL() As String
+            Get
+                Return "MSG_INPUT_SYMBOL"
+            End Get
+        End Property
+
         Friend ReadOnly Property MSg_NoSpecification() As String
             Get
                 Return "MSg_NoSpecification"
+            End Get
+        End Property
+
+        Friend ReadOnly Property MSG_SELECT_CONTRACT() As String
+            Get
+                Return "MSG_SELECT_CONTRACT"
             End Get
         End Property
 

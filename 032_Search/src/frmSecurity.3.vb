@@ -139,10 +139,10 @@ Partial Public Class frmSecurity
                     End If
                 End If
                 If company.GetType.ToString = TYPE_DATE_TIME_PICKER Then
-                    PopulateDateTimePickers(company, m_objData.getFieldByName(m, company.Name.Substring(3), o))
+                    Common.SetDateTimePickerValue(company, m_objData.getFieldByName(m, company.Name.Substring(3), o))
                 End If
                 If company.GetType.ToString = TYPE_CHECK_BOX Then
-                    PopulateCheckBoxes(company, m_objData.getFieldByName(m, company.Name.Substring(3), o))
+                    Common.SetCheckBoxValue(company, m_objData.getFieldByName(m, company.Name.Substring(3), o))
                 End If
             End While
         Finally
@@ -320,7 +320,7 @@ Partial Public Class frmSecurity
                 btnSecurityCancel.Visible = False
                 Me.Cursor = Cursors.Default
             Else
-                MyMessage.Show(m_objData.getField(0, 1).ToString, strEmpty(), Me.Text, , CustomDialogIcons.iconInformation)
+                MyMessage.Show(m_objData.getField(0, 1).ToString, strEmpty(), Me.Text, CustomDialogIcons.iconInformation)
             End If
         Catch ex As Exception
             Infrastructure.Logger.WriteLog(ERROR_FILLING_SECURITY_DATA + ex.Message)
@@ -450,7 +450,7 @@ Partial Public Class frmSecurity
         bIsAdd = False
         bIsEdit = False
         ' Each call adds another handler to SelectionFinished.
-        AddHandler m_frmSelectSecurity.SelectionFinished, AddressOf SetSecuritySymbol
+        AddHandler mfrmSearchContracts.SelectionFinished, AddressOf SetSecuritySymbol
     End Sub
 
     ''' <summary>
@@ -723,7 +723,7 @@ Partial Public Class frmSecurity
 
     Private Sub SecurityAdmin(ByVal Sender As Object, ByVal e As EventArgs) Handles MyBase.Load
 
-        PopulateContainerForm(Me, grpMarketWatchGroup, CONTINUOUS_SECURITY_ADMINISTRATOR, 3, grpMarketWatchMainPanel, dockmanger)
+        Common.AddDockingContent(Me, grpMarketWatchGroup, CONTINUOUS_SECURITY_ADMINISTRATOR, 3, grpMarketWatchMainPanel, dockmanger)
         grpMarketWatchGroup.Visible = True
         m_Servlet = DataForStocks.GetDataForStocks.GetInstance
         m_UtilityScript = Utilities.UtilitiesHelper.UtilityScript.GetInstance

@@ -9,12 +9,12 @@ Partial Public Class frmSecurity
 
 #Region " FIELD MEMEBERS "
 
-    Private mlngId As Long
-    Private mintExchangeId As Integer
+    Private m_SecurityId As Long
+    Private m_ExchangeId As Integer
     Private mintColumnClick As Integer
-    Private mobjGetData As DataForStocks.GetDataForStocks
-    Private pobjScripModel As UtilitiesHelper.UtilityScript
-    Private pobjEmsModel As UtilitiesHelper.UtilityEMS
+    Private m_Servlet As DataForStocks.GetDataForStocks
+    Private m_UtilityScript As UtilitiesHelper.UtilityScript
+    Private m_UtilityEMS As UtilitiesHelper.UtilityEMS
     Private pfrmParent As Object
 
     Private mblnIsMinized As Boolean
@@ -92,7 +92,7 @@ Partial Public Class frmSecurity
                 End If
                 ' Non-numeric ids make CInt or CLng throw to the caller. Rows whose script lookup
                 ' returns Nothing are dropped without notice.
-                Dim objSecurityBase As SecurityBase = CType(pobjScripModel.GetScript(CInt(pstrEXISTINGSYMBOL), CLng(strSecurityID), CInt(General.MKT_EQUITY_VALUE)), SecurityBase)
+                Dim objSecurityBase As SecurityBase = CType(m_UtilityScript.GetScript(CInt(pstrEXISTINGSYMBOL), CLng(strSecurityID), CInt(General.MKT_EQUITY_VALUE)), SecurityBase)
                 If objSecurityBase IsNot Nothing Then
                     lstNewState = New SecurityItem(strSecurityID, pstrSymbol, pstrSeries, pstrCompanyName, pstrNSCID, pstrBSCID, objSecurityBase.ISIN, CStr(objSecurityBase.ExchangeId))
                     lstvwSecurities.Items.Add(lstNewState)
@@ -124,7 +124,7 @@ Partial Public Class frmSecurity
 
 #Region "Form Events"
 
-    Private Sub lstvwSecurities_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lstvwSecurities_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstvwSecurities.SelectedIndexChanged
         Try
             If Me.lstvwSecurities.SelectedItems.Count > 0 Then
                 If Me.lstvwSecurities.SelectedIndices(0) <> -1 Then
@@ -132,7 +132,7 @@ Partial Public Class frmSecurity
                     Dim objSecurityItem As SecurityItem = CType(Me.lstvwSecurities.SelectedItems(0), SecurityItem)
                     ' The id comes from the selected row, but DisplaySecurity may overwrite it
                     ' with the id found from the symbol and series boxes.
-                    mlngId = CLng(objSecurityItem.SCId)
+                    m_SecurityId = CLng(objSecurityItem.SCId)
                     DisplaySecuritiesDetails(objSecurityItem.ISIN, objSecurityItem.ExchangeId)
                     DisplaySecurity(objSecurityItem.ExchangeId)
                 End If
@@ -144,7 +144,7 @@ Partial Public Class frmSecurity
 
     End Sub
 
-    Private Sub btnSearchSymbols_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnSearchSymbols_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSearchSymbols.Click
         ViewSecurity()
 
     End Sub
@@ -168,7 +168,7 @@ Partial Public Class frmSecurity
             Dim pobjRHelperUtil As RecordSplitter.RecordHelper
             Dim pstrTargetResponse As String
             Try
-                strURL = mobjGetData.GetDataFromServer(SecurityConstants.SERVLET_NAME_SEARCH_SECURITY, _
+                strURL = m_Servlet.GetDataFromServer(SecurityConstants.SERVLET_NAME_SEARCH_SECURITY, _
                     pstrParam, pstrParamValue, False, Nothing)
             Catch ex As Exception
                 MyMessage.Show(ex.Message, l.ERROR_MSG, Me.Text, CustomDialogIcons.Error)
@@ -233,7 +233,7 @@ Partial Public Class frmSecurity
             End If
             Try
                 Dim objResponse As New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf DisplaySearchResponseText)
-                mobjGetData.GetDataFromServer(Constants.SecurityConstants.SERVLET_NAME_SEARCH_SECURITY, _
+                m_Servlet.GetDataFromServer(Constants.SecurityConstants.SERVLET_NAME_SEARCH_SECURITY, _
                         pstrParam, pstrParamValue, False, objResponse)
             Catch ex As Exception
                 MyMessage.Show(ex.Message, l.ERROR_MSG, Me.Text, CustomDialogIcons.Error)
@@ -288,9 +288,9 @@ Partial Public Class frmSecurity
 
     End Sub
 
-    Private Sub btnCancelSymbols_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnCancelSymbols_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancelSymbols.Click
 
-        ClearSecurityDetails()
+        ResetFormFields()
         btnSearchSymbols.Visible = True
         btnCancelSymbols.Enabled = False
 
@@ -300,7 +300,7 @@ Partial Public Class frmSecurity
     ''' Clicking the same column twice sorts it with AltSort and resets the memory, so a third click
     ''' sorts normally again.
     ''' </summary>
-    Private Sub lstvwSecurities_ColumnClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs)
+    Private Sub lstvwSecurities_ColumnClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles lstvwSecurities.ColumnClick
         Dim objColumnClick As New InheritedList.InheritedList.SortClass
         objColumnClick.column = e.Column
         If mintColumnClick = e.Column Then
@@ -340,7 +340,7 @@ Partial Public Class frmSecurity
     Public Sub ShowSecurityDetails(ByVal pstrSymbol As String, ByVal pstrSeries As String, ByVal pstrExchange As String)
         cmbSymbols.Text = pstrSymbol
         txtSeries.Text = pstrSeries
-        Dim pstrExchangeId As String = CType(pobjEmsModel.GetExchangeId(pstrExchange), String)
+        Dim pstrExchangeId As String = CType(m_UtilityEMS.GetExchangeId(pstrExchange), String)
         ' Any exchange other than NSE selects the ZALVITRO tab.
         If pstrExchangeId = General.EX_NSE_VALUE Then
             tbcScriptDefaults.SelectedTab = tabPage_NSE
@@ -358,18 +358,18 @@ Partial Public Class frmSecurity
     ''' nothing matches it exits and leaves the previous details on screen.
     ''' </summary>
     Private Sub DisplaySecurity(ByVal pstrexchangeId As String)
-        Dim pobjScript As SecurityBase = CType(pobjScripModel.GetScript(CInt(pstrexchangeId), CInt(General.MKT_EQUITY_VALUE), cmbSymbols.Text, txtSeries.Text), SecurityBase)
+        Dim pobjScript As SecurityBase = CType(m_UtilityScript.GetScript(CInt(pstrexchangeId), CInt(General.MKT_EQUITY_VALUE), cmbSymbols.Text, txtSeries.Text), SecurityBase)
         If pobjScript Is Nothing Then Exit Sub
         txtSecurityName.Text = pobjScript.CompanyName
-        mlngId = pobjScript.Id
+        m_SecurityId = pobjScript.Id
 
-        mintExchangeId = pobjScript.ExchangeId
+        m_ExchangeId = pobjScript.ExchangeId
 
         DisplaySecuritiesDetails(pobjScript.ISIN, CStr(pobjScript.ExchangeId))
 
         ' ExchangeId is compared numerically, so EX_ZALVITRO_VALUE and EX_NSE_VALUE must be numeric
         ' strings.
-        If mintExchangeId = CDbl(General.EX_ZALVITRO_VALUE) Then
+        If m_ExchangeId = CDbl(General.EX_ZALVITRO_VALUE) Then
             If Convert.ToString(pobjScript.Stage) <> l.ERROR_MSG Then
                 If Convert.ToString(pobjScript.Stage).Contains(l.BOOK_CLOSURE_DATES_ROUTINE) Then
                     Dim pstrBookClosure() As String
@@ -397,7 +397,7 @@ Partial Public Class frmSecurity
                     txtBSCField2.Text = Convert.ToString(pobjScript.Stage)
                 End If
             End If
-        ElseIf mintExchangeId = CDbl(General.EX_NSE_VALUE) Then
+        ElseIf m_ExchangeId = CDbl(General.EX_NSE_VALUE) Then
             ' For NSE only the text before the first "^" is shown, and it replaces the box
             ' contents.
             If Convert.ToString(pobjScript.Stage).Contains(l.NSC_FIELD2) Then
@@ -417,13 +417,13 @@ Partial Public Class frmSecurity
         If e.KeyCode = Keys.Escape Then Me.Close()
     End Sub
 
-    Private Sub lstvwSecurities_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub lstvwSecurities_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles lstvwSecurities.KeyDown
         If e.KeyCode = Keys.Escape Then Me.Close()
     End Sub
     Private Sub txtBSCID_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         If e.KeyCode = Keys.Escape Then Me.Close()
     End Sub
-    Private Sub UserControl1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub UserControl1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles UserControl1.KeyDown
         If e.KeyCode = Keys.Return OrElse e.KeyCode = Keys.Return Then
             btnSaveSecurity.PerformClick()
 
@@ -434,7 +434,7 @@ Partial Public Class frmSecurity
     ''' <summary>
     ''' The ZALVITRO tab is resized to UserControl1 each time it is selected.
     ''' </summary>
-    Private Sub tbcScriptDefaults_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tbcScriptDefaults_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles tbcScriptDefaults.SelectedIndexChanged
         If tbcScriptDefaults.SelectedTab Is tabPage_ZALVITRO Then
             tabPage_ZALVITRO.Height = UserControl1.Height
             tabPage_ZALVITRO.Width = UserControl1.Width

@@ -237,6 +237,11 @@ Namespace UtilitiesHelper
             End Try
         End Function
 
+
+        ''' <summary>The script of an exchange and market with the given symbol and series.</summary>
+        Public Function GetScript(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrSymbol As String, ByVal pstrSeries As String) As IScript
+            Return GetScript(pintExchangeId, pintMarketId, pstrSymbol, "", "", "", "", pstrSeries)
+        End Function
         Private Shared Function NullIfEmpty(ByVal pstrValue As String) As Object
             If pstrValue Is Nothing OrElse pstrValue.Trim.Length = 0 Then Return Nothing
             Return pstrValue.Trim

@@ -62,9 +62,9 @@ namespace CommonFrontEnd.SharedMemories
                 AD2TRDataUpdationAuction += AdminTradeViewVM.ExecuteAD2TRAuction;
 #pragma warning restore CS8622 // Nullability of reference types in type of parameter doesn't match the target delegate (possibly because of nullability attributes).
                 OnlineTradesKeySet = new HashSet<string>();
-                싗싵 = new ConcurrentDictionary<string, Type>();
+                TypeCache = new ConcurrentDictionary<string, Type>();
 
-                싗싲 = new ConcurrentDictionary<long, Tuple<PropertyInfo[], PropertyInfo[],
+                PropertyInfoCache = new ConcurrentDictionary<long, Tuple<PropertyInfo[], PropertyInfo[],
             PropertyInfo[], Dictionary<string, PropertyInfo[]>,
             Dictionary<string, PropertyInfo[]>, Dictionary<string, PropertyInfo[]>>>();
 
@@ -76,7 +76,7 @@ namespace CommonFrontEnd.SharedMemories
                 int length = types.Count();
                 for (int i = 0; i < length; i++)
                 {
-                    싗싵.TryAdd(types[i].Name, types[i]);
+                    TypeCache.TryAdd(types[i].Name, types[i]);
                 }
 
 
@@ -86,7 +86,7 @@ namespace CommonFrontEnd.SharedMemories
                 for (int i = 0; i < length; i++)
                 {
                     string typeName = types[i].Name;
-                    Type type = 싗싵[typeName];
+                    Type type = TypeCache[typeName];
                     Type compiledType = types[i];
 
                     PropertyInfo[] typeProperties = null,
@@ -200,7 +200,7 @@ namespace CommonFrontEnd.SharedMemories
                                 // Throws KeyNotFoundException if the configured item type name is
                                 // not a type in this assembly; the outer catch then logs it and
                                 // stops the whole loop, so later types are not cached.
-                                Type itemTypeName = 싗싵[items[j].Type];
+                                Type itemTypeName = TypeCache[items[j].Type];
                                 PropertyInfo[] message_items_prop_info = itemTypeName.GetProperties();
                                 // The key is the containing type's name, not the item's, so a
                                 // message with two or more Repeat items throws ArgumentException
@@ -220,7 +220,7 @@ namespace CommonFrontEnd.SharedMemories
                             int loopTo = items.Count;
                             for (int j = 0; j < loopTo; j++)
                             {
-                                Type itemTypeName = 싗싵[items[j].Type];
+                                Type itemTypeName = TypeCache[items[j].Type];
                                 PropertyInfo[] message_items_prop_info =itemTypeName.GetProperties();
                                 replyMessageItemTypePropertyInfo.Add(typeName, message_items_prop_info);
                             }
@@ -237,7 +237,7 @@ namespace CommonFrontEnd.SharedMemories
                             int loopTo = items.Count;
                             for (int j = 0; j < loopTo; j++)
                             {
-                                Type itemTypeName = 싗싵[items[j].Type];
+                                Type itemTypeName = TypeCache[items[j].Type];
                                 PropertyInfo[] message_items_prop_info = itemTypeName.GetProperties();
                                 umsMessageItemTypePropertyInfo.Add(typeName, message_items_prop_info);
                             }
@@ -249,31 +249,31 @@ namespace CommonFrontEnd.SharedMemories
                     // not erase what an earlier one cached.
                     if (getRequestResponseCatId != -1)
                     {
-                        if (싗싲.ContainsKey(Convert.ToInt64(getRequestResponseCatId)))
+                        if (PropertyInfoCache.ContainsKey(Convert.ToInt64(getRequestResponseCatId)))
                         {
                             if(typeProperties == null)
                             {
-                                typeProperties = 싗싲[Convert.ToInt64(getRequestResponseCatId)].Item1;
+                                typeProperties = PropertyInfoCache[Convert.ToInt64(getRequestResponseCatId)].Item1;
                             }
                             if(compiledTypeProperties == null)
                             {
-                                compiledTypeProperties = 싗싲[Convert.ToInt64(getRequestResponseCatId)].Item2;
+                                compiledTypeProperties = PropertyInfoCache[Convert.ToInt64(getRequestResponseCatId)].Item2;
                             }
                             if(repeatTypeProperties == null)
                             {
-                                repeatTypeProperties = 싗싲[Convert.ToInt64(getRequestResponseCatId)].Item3;
+                                repeatTypeProperties = PropertyInfoCache[Convert.ToInt64(getRequestResponseCatId)].Item3;
                             }
                             if(requestMessageItemTypePropertyInfo == null)
                             {
-                                requestMessageItemTypePropertyInfo = 싗싲[Convert.ToInt64(getRequestResponseCatId)].Item4;
+                                requestMessageItemTypePropertyInfo = PropertyInfoCache[Convert.ToInt64(getRequestResponseCatId)].Item4;
                             }
                             if(replyMessageItemTypePropertyInfo == null)
                             {
-                                replyMessageItemTypePropertyInfo = 싗싲[Convert.ToInt64(getRequestResponseCatId)].Item5;
+                                replyMessageItemTypePropertyInfo = PropertyInfoCache[Convert.ToInt64(getRequestResponseCatId)].Item5;
                             }
                             if(umsMessageItemTypePropertyInfo == null)
                             {
-                                umsMessageItemTypePropertyInfo = 싗싲[Convert.ToInt64(getRequestResponseCatId)].Item6;
+                                umsMessageItemTypePropertyInfo = PropertyInfoCache[Convert.ToInt64(getRequestResponseCatId)].Item6;
                             }
                         }
 
@@ -286,7 +286,7 @@ namespace CommonFrontEnd.SharedMemories
 
                         // The merged tuple always replaces the stored one; the merge above is what
                         // keeps earlier slots.
-                        싗싲.AddOrUpdate(Convert.ToInt64(getRequestResponseCatId),
+                        PropertyInfoCache.AddOrUpdate(Convert.ToInt64(getRequestResponseCatId),
                             val, (key, oldValue) => val);
                     }
                 }

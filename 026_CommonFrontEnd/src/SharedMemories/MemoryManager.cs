@@ -156,6 +156,12 @@ namespace CommonFrontEnd.SharedMemories
         /// </summary>
         private const int MaxBufferSize = 131072;
 
+        // The reply being reassembled across reads (ProcessRecdBuffer): its bytes, how many have
+        // arrived, and how many are still owed.
+        private static byte[] 싗쌂 = new byte[MaxBufferSize];
+        private static int 싗싞;
+        private static int 싗쌎;
+
         private static BowProcessor bowProcessor;
 
         /// <summary>

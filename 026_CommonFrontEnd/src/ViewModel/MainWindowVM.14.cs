@@ -120,20 +120,20 @@ namespace CommonFrontEnd.ViewModel
                 // for replies and Item3 for UMS. Item4, Item5 and Item6 are dictionaries of
                 // repeating-group property sets keyed by message name.
                 if (ReqType == 1)
-                    propertyinfo = MemoryManager.ProtoTypes[(long)msgtype].Item1;
+                    propertyinfo = MemoryManager.PropertyInfoCache[(long)msgtype].Item1;
                 else if (ReqType == 0)
                 {
                     if (dto == 0)
-                        propertyinfo = MemoryManager.ProtoTypes[(long)msgtype].Item3;
+                        propertyinfo = MemoryManager.PropertyInfoCache[(long)msgtype].Item3;
                     else
-                        propertyinfo = MemoryManager.ProtoTypes[(long)msgtype].Item2;
+                        propertyinfo = MemoryManager.PropertyInfoCache[(long)msgtype].Item2;
                 }
 
                 else if (ReqType == 4)
                 {
                     if (dto == 1)
                     {
-                        Dictionary<string, PropertyInfo[]> inrepDict = MemoryManager.ProtoTypes[(long)msgtype].Item5;
+                        Dictionary<string, PropertyInfo[]> inrepDict = MemoryManager.PropertyInfoCache[(long)msgtype].Item5;
 
                         // An empty or null dictionary leaves propertyinfo null. The first binary
                         // field lookup then throws, and the catch logs it.
@@ -144,7 +144,7 @@ namespace CommonFrontEnd.ViewModel
                     }
                     else
                     {
-                        Dictionary<string, PropertyInfo[]> outrepDict=MemoryManager.ProtoTypes[(long)msgtype].Item6;
+                        Dictionary<string, PropertyInfo[]> outrepDict=MemoryManager.PropertyInfoCache[(long)msgtype].Item6;
                         if (outrepDict != null && outrepDict.Count > 0)
                         {
                             propertyinfo = outrepDict[CurrentMessage.Name];
@@ -153,7 +153,7 @@ namespace CommonFrontEnd.ViewModel
                 }
                 else if(ReqType==5)
                 {
-                    Dictionary<string, PropertyInfo[]> reolandRepDict = MemoryManager.ProtoTypes[(long)msgtype].Item4;
+                    Dictionary<string, PropertyInfo[]> reolandRepDict = MemoryManager.PropertyInfoCache[(long)msgtype].Item4;
                     if (reolandRepDict != null && reolandRepDict.Count > 0)
                     {
                         propertyinfo = reolandRepDict[CurrentMessage.Name];
@@ -345,7 +345,7 @@ namespace CommonFrontEnd.ViewModel
                             // value, which may be null.
                             if (dto == 0)
                             {
-                                Dictionary<string, PropertyInfo[]> outrepDict = MemoryManager.ProtoTypes[(long)msgtype].Item6;
+                                Dictionary<string, PropertyInfo[]> outrepDict = MemoryManager.PropertyInfoCache[(long)msgtype].Item6;
                                 if (outrepDict != null && outrepDict.Count > 0 && outrepDict.ContainsKey(Filed.Name))
                                 {
                                     repeatprop = outrepDict[Filed.Name];
@@ -354,7 +354,7 @@ namespace CommonFrontEnd.ViewModel
                             }
                             else
                             {
-                                Dictionary<string, PropertyInfo[]> inrepDict = MemoryManager.ProtoTypes[(long)msgtype].Item5;
+                                Dictionary<string, PropertyInfo[]> inrepDict = MemoryManager.PropertyInfoCache[(long)msgtype].Item5;
                                 if (inrepDict != null && inrepDict.Count > 0 && inrepDict.ContainsKey(Filed.Name))
                                 {
                                     repeatprop = inrepDict[Filed.Name];

@@ -20,6 +20,7 @@ using System.Windows.Input;
 
 namespace CommonFrontEnd.Processor.Order
 {
+    using Limit = CommonFrontEnd.SharedMemories.Limit;
     /// <summary>
     /// Normal Order Donwload Processor
     /// </summary>

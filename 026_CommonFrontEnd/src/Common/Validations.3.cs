@@ -10,6 +10,8 @@ using CommonFrontEnd.Common;
 
 namespace CommonFrontEnd.Common
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using Globals = MarketWatch.Shared.SessionData;
     public abstract partial class Validations
     {
         /// <summary>

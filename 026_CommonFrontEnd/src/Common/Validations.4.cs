@@ -6,6 +6,8 @@ using System.Windows;
 
 namespace CommonFrontEnd.Common
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using TerminalStatus = MarketWatch.Shared.SessionData;
     public abstract partial class Validations
     {
         /// <summary>

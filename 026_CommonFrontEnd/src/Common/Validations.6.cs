@@ -215,7 +215,7 @@ namespace CommonFrontEnd.Common
             #region Validate Order with Parent (Enhanced VWAP order) Condition based on buy order or sell order
             // The parent price-cap comparison applies only to non-Trader roles and only on the
             // listed order screens.
-            if (global::BGServices.GETInstance.Role != Enumerations.Role.Trader.ToString())
+            if (SharedMemories.SIngletonClass.GETInstance.Role != Enumerations.Role.Trader.ToString())
             {
                 if (parentInstructionID > 0 && (screenName.ToLower() == "institution order entry" || screenName.ToLower().Contains("basket order") || screenName.ToLower() == "order amendment" || screenName.ToLower() == "quick order"))
                 {

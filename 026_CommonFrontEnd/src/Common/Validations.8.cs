@@ -16,7 +16,7 @@ namespace CommonFrontEnd.Common
 {
     public abstract partial class Validations
     {   
-        static SIngletonClass singleOrderVMInstance = SIngletonClass.GETInstance;
+        static MarketWatch.Shared.SessionData singleOrderVMInstance = SIngletonClass.GETInstance;
 
         #region data members
         public static int MAXQTYLIMIT = 1000000000;

@@ -18,7 +18,7 @@ namespace CommonFrontEnd.Common
         /// One shared instance whose login and connection flags are read by VaildateScripDetails
         /// for every call, so all callers see the same connection state.
         /// </summary>
-        static SIngletonClass ViewModelBaseObj = SIngletonClass.GETInstance;
+        static MarketWatch.Shared.SessionData ViewModelBaseObj = SIngletonClass.GETInstance;
 
         /// <summary>
         /// Upper bound for a typed quantity. It sits below int.MaxValue (2147483647), so a value

@@ -5,6 +5,8 @@ using System;
 
 namespace MarketWatch
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using MainWindow = MarketWatch.Shared.SessionData;
     class AdminTradeEnhancementSender
     {
         private IRequestProcessor tradeProcessor;

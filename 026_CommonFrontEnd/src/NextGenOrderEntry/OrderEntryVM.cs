@@ -17,6 +17,8 @@ using SharedMemories = CommonFrontEnd.SharedMemories;
 
 namespace NextGenOrderEntry
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using OrderEntry = MarketWatch.Shared.SessionData;
     partial class OrderEntryVM : CommonFrontEnd.ViewModel.BaseViewModel
     {
         #region Properties

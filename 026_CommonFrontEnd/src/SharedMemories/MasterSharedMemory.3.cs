@@ -12,6 +12,8 @@ using CommonFrontEnd.Model.Admin;
 
 namespace CommonFrontEnd.SharedMemories
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using MainWindow = MarketWatch.Shared.SessionData;
     #region public methods, properties
     public static partial class MasterSharedMemory
     {

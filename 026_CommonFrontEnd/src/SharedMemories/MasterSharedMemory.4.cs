@@ -14,6 +14,8 @@ using static CommonFrontEnd.Common.Enumerations;
 
 namespace CommonFrontEnd.SharedMemories
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using DataManager = MarketWatch.Shared.SessionData;
     public static partial class MasterSharedMemory
     {
         /// <summary>

@@ -1,4 +1,5 @@
 using CommonFrontEnd.Common;
+using CommonFrontEnd.Global;
 using CommonFrontEnd.Model.Admin;
 using CommonFrontEnd.Model.CorporateAction;
 using CommonFrontEnd.Model.Order;

@@ -24,6 +24,8 @@ using System.Windows.Input;
 
 namespace CommonFrontEnd.SharedMemories
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using UtilityRoles = MarketWatch.Shared.SessionData;
     public static partial class MemoryManager
     {
         public static void OpenAuctionScreen(string screenName)

@@ -24,6 +24,8 @@ using System.Windows.Threading;
 
 namespace CommonFrontEnd.SharedMemories
 {
+    // The session read under the name of its socket state.
+    using SocketConnection = SIngletonClass;
     /// <summary>
     /// Pairs a trade id with the combined user/dealer/split key it belongs to. Instances are held
     /// in TradeIdList.

@@ -224,7 +224,7 @@ namespace CommonFrontEnd.SharedMemories
                     // The fund manager key is packed against this client's InstId, not the split's
                     // member. For example, InstId 7 and fund manager 15 give 70015. A zero or
                     // negative ID skips the lookup.
-                    var FundMTrader = MasterSharedMemory.GETInstance.InstId * 10000 + bufferData.FundManagerId;
+                    var FundMTrader = SIngletonClass.GETInstance.InstId * 10000 + bufferData.FundManagerId;
                     if (MainWindowVM.GetInstance.DealerMemory.ContainsKey(FundMTrader))
                     {
                         splitinstdata.FundManagerName = MainWindowVM.GetInstance.DealerMemory[FundMTrader].DealerName;

@@ -20,6 +20,8 @@ using CommonFrontEnd.ViewModel.Institution;
 
 namespace CommonFrontEnd.SharedMemories
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using ApplicationInformation = MarketWatch.Shared.SessionData;
     public static partial class MemoryManager
     {
         #region METHODS

@@ -21,6 +21,8 @@ using System.Windows.Automation.Peers;
 
 namespace CommonFrontEnd.SharedMemories
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using InstitutionTerminalVM = MarketWatch.Shared.SessionData;
     public static partial class MemoryManager
     {
         #region Members

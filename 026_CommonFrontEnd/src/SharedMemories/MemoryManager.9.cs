@@ -29,6 +29,8 @@ using CommonFrontEnd.ViewModel.Trade;
 
 namespace CommonFrontEnd.SharedMemories
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using TWSInstructionModel = MarketWatch.Shared.SessionData;
     public static partial class MemoryManager
     {
         private static void UpdateUIGridForIntradayData(MainInstructionModel updatedInstruction)

@@ -26,6 +26,8 @@ using MultiLegMW;
 
 namespace CommonFrontEnd.SharedMemories
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using InstituteDataProcessor = MarketWatch.Shared.SessionData;
     public static partial class MemoryManager
     {
         //Memory To store NetPosition for All Scrips Sending Terminal from broker

@@ -9,7 +9,7 @@ namespace CommonFrontEnd.SharedMemories
     /// Builds per-member, per-trader copies of the default settings files at startup, and then
     /// loads the configuration.
     /// </summary>
-    public class SettingsManager
+    public class SettingsManager : SIngletonClass
     {
         static internal string AppSettingsXmlPath { get; set; }
         static private string DefaultAppSettingsXmlPath { get; set; }

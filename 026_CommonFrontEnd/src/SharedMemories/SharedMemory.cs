@@ -19,6 +19,8 @@ using CommonFrontEnd.ViewModel;
 
 namespace CommonFrontEnd.SharedMemories
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using globalDataWrapper = MarketWatch.Shared.SessionData;
     public class ScripMasterNSEIndices
     {
         public Int64 IndexCode { get; set; }

@@ -100,7 +100,7 @@ namespace CommonFrontEnd.View
             {
                 // The chart only opens for a logged-in user; otherwise the double-click does
                 // nothing.
-                if (Login.GETInstance.IsLoggedIN)
+                if (SharedMemories.SIngletonClass.GETInstance.IsLoggedIN)
                 {
                     MainWindowVM.GetInstance.SensexGrpah(null);
                 }

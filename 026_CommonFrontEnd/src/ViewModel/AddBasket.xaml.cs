@@ -6,6 +6,8 @@ using System.Windows;
 
 namespace CommonFrontEnd.ViewModel
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using GlobalClass = MarketWatch.Shared.SessionData;
     /// <summary>
     /// Single shared view model for the transaction window; the window and its commands all bind to
     /// the one instance returned by GETInstance.

@@ -12,6 +12,8 @@ using System.Windows.Controls;
 using System.Text.RegularExpressions;
 namespace CommonFrontEnd.ViewModel
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using CommonVMData = MarketWatch.Shared.SessionData;
     public class AdmDealerPasswordResetVM: BaseViewModel
     {
         private static string _defaultPwd;

@@ -7,6 +7,8 @@ using System.Windows;
 
 namespace CommonFrontEnd.ViewModel
 {
+	// The login session (MarketWatch.Shared.SessionData) read under another name.
+	using SocketData = MarketWatch.Shared.SessionData;
 	/// <summary>
 	/// View model for the yes/no conversion prompt. It is a lazily created singleton, so the same
 	/// instance is reused each time the prompt is shown.
@@ -128,9 +130,9 @@ namespace CommonFrontEnd.ViewModel
 
 			string thefolder = string.Empty;
 
-			int memberId = SocketData.GETInstance.MemberId;
+			int memberId = (int)SocketData.GETInstance.MemberId;
 
-			int traderId = SocketData.GETInstance.TraderId;
+			int traderId = (int)SocketData.GETInstance.TraderId;
 
 			// The trader id is padded to five digits, so trader 42 becomes "00042" in the
 			// per-login folder name.

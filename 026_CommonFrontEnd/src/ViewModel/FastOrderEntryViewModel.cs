@@ -19,6 +19,8 @@ using CommonFrontEnd.View.Order;
 
 namespace CommonFrontEnd.ViewModel
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using NormalOEVM = MarketWatch.Shared.SessionData;
     using Limit = CommonFrontEnd.SharedMemories.Limit;
     class FastOrderEntryViewModel : BaseViewModel
     {

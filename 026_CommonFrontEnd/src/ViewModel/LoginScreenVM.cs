@@ -29,6 +29,8 @@ using CommonFrontEnd.Model.ETIMessageStructure;
 
 namespace CommonFrontEnd.ViewModel
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using Globals = MarketWatch.Shared.SessionData;
     /// <summary>
     /// Class refers to the Viewmodel for Login
     /// </summary>

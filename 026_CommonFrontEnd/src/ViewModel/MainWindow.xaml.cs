@@ -18,6 +18,8 @@ using Timer = System.Timers.Timer;
 
 namespace CommonFrontEnd.ViewModel
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using MemorySnapshot = MarketWatch.Shared.SessionData;
     public sealed partial class MainWindowVM : BaseViewModel, INotifyPropertyChanged
     {
         #region Fucntions

@@ -8,6 +8,7 @@ using System.Runtime.InteropServices;
 using CommonFrontEnd.Common;
 using System.Windows.Controls;
 using static CommonFrontEnd.Common.Enumerations;
+using static MarketWatch.Shared.SessionData;
 
 namespace CommonFrontEnd.ViewModel
 {

@@ -13,6 +13,8 @@ using CommonFrontEnd.SharedMemories;
 
 namespace CommonFrontEnd.ViewModel
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using SX = MarketWatch.Shared.SessionData;
     public sealed partial class MainWindowVM : BaseViewModel, INotifyPropertyChanged
 	{
 		#region Inst Logging

@@ -1,4 +1,5 @@
 using CommonFrontEnd.Common;
+using CommonFrontEnd.Global;
 using CommonFrontEnd.SharedMemories;
 using CommonFrontEnd.View;
 using System;

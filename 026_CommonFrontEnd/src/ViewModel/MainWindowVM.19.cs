@@ -33,6 +33,8 @@ using Window = System.Windows.Window;
 
 namespace CommonFrontEnd.ViewModel
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using SessionManager = MarketWatch.Shared.SessionData;
     public sealed partial class MainWindowVM : BaseViewModel, INotifyPropertyChanged
     {
         public static int BLANKVALUE = -1;

@@ -22,6 +22,7 @@ using CommonFrontEnd.SharedMemories;
 
 using HTTPRequestHelper;
 using static CommonFrontEnd.Common.Enumerations;
+using static MarketWatch.Shared.SessionData;
 
 
 namespace CommonFrontEnd.ViewModel
@@ -147,7 +148,7 @@ namespace CommonFrontEnd.ViewModel
                 {
                     ((OrderSlicingViewModel)OrderSlicingWindow.cmbScrip.DataContext).IsCalledFromMenuBar = true;
                     ((OrderSlicingViewModel)OrderSlicingWindow.cmbScrip.DataContext).IsInitialLoad = false;
-                    ((OrderSlicingViewModel)OrderSlicingWindow.cmbScrip.DataContext).ScripCodeId = GETInstance.ScripCodeId;
+                    ((OrderSlicingViewModel)OrderSlicingWindow.cmbScrip.DataContext).ScripCodeId = GETInstance.SelectedTouchLineScripID;
                     ((OrderSlicingViewModel)OrderSlicingWindow.cmbScrip.DataContext).IsInstituteInstruction = false;
 
                 }

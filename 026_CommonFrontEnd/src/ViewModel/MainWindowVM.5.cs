@@ -3,6 +3,8 @@ using CommonFrontEnd.Common;
 
 namespace CommonFrontEnd.ViewModel
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using UserSession = MarketWatch.Shared.SessionData;
     public sealed partial class MainWindowVM:BaseViewModel,System.ComponentModel.INotifyPropertyChanged
     {
 		/// <summary>

@@ -25,6 +25,8 @@ using System.Windows;
 
 namespace CommonFrontEnd.ViewModel
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using UtilityUI = MarketWatch.Shared.SessionData;
     public sealed partial class MainWindowVM : BaseViewModel, INotifyPropertyChanged
     {
 
@@ -765,8 +767,8 @@ namespace CommonFrontEnd.ViewModel
         public void SaveWorkspace_Click(object p)
         {
             string FileName = string.Empty;
-            string MemberID = UtilityUI.GETInstance.MemberId;
-            string TraderID = UtilityUI.GETInstance.TraderId;
+            string MemberID = UtilityUI.GETInstance.MemberId.ToString();
+            string TraderID = UtilityUI.GETInstance.TraderId.ToString();
 
             DirectoryInfo di = new DirectoryInfo(Path.GetFullPath(Path.Combine(UtilityUI.GETInstance.CurrentDirectory, ConstantMessages.WorkspacePath)));
             // The path is built by plain string concatenation, with no separator added, so the

@@ -31,6 +31,8 @@ using System.Reflection;
 
 namespace CommonFrontEnd.ViewModel
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using GlobalUserProperties = MarketWatch.Shared.SessionData;
     /// <summary>
     /// ViewModel of the main window
     /// </summary>

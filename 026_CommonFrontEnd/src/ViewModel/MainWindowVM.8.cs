@@ -24,6 +24,8 @@ using Utilities;
 
 namespace CommonFrontEnd.ViewModel
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using LogInVM = MarketWatch.Shared.SessionData;
     public sealed partial class MainWindowVM : BaseViewModel, System.ComponentModel.INotifyPropertyChanged
     {
 

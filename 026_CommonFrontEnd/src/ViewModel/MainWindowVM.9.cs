@@ -27,6 +27,7 @@ using static System.Windows.Application;
 
 namespace CommonFrontEnd.ViewModel
 {
+    using SocketConnection = CommonFrontEnd.SharedMemories.SIngletonClass;
     public sealed partial class MainWindowVM : BaseViewModel, INotifyPropertyChanged
 
     {

@@ -38,8 +38,8 @@ namespace CommonFrontEnd.ViewModel
         public string Role { get => SIngletonClass.GETInstance.Role; set => SIngletonClass.GETInstance.Role = value; }
         public bool IsLoggedIN { get => SIngletonClass.GETInstance.IsLoggedIN; set => SIngletonClass.GETInstance.IsLoggedIN = value; }
         public bool IsInstTerminal { get => SIngletonClass.GETInstance.IsInstTerminal; set => SIngletonClass.GETInstance.IsInstTerminal = value; }
-        public int MemberId { get => SIngletonClass.GETInstance.MemberId; set => SIngletonClass.GETInstance.MemberId = value; }
-        public int TraderId { get => SIngletonClass.GETInstance.TraderId; set => SIngletonClass.GETInstance.TraderId = value; }
+        public uint MemberId { get => SIngletonClass.GETInstance.MemberId; set => SIngletonClass.GETInstance.MemberId = value; }
+        public uint TraderId { get => SIngletonClass.GETInstance.TraderId; set => SIngletonClass.GETInstance.TraderId = value; }
         public int DealerId { get => SIngletonClass.GETInstance.DealerId; set => SIngletonClass.GETInstance.DealerId = value; }
         public int InstId { get => SIngletonClass.GETInstance.InstId; set => SIngletonClass.GETInstance.InstId = value; }
         public DateTime TodaysDateTime { get => SIngletonClass.GETInstance.TodaysDateTime; set => SIngletonClass.GETInstance.TodaysDateTime = value; }

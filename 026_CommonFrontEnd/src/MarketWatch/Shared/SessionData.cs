@@ -1,6 +1,7 @@
 namespace MarketWatch.Shared
 {
     using System;
+    using System.Threading;
     using System.Windows;
     using System.Windows.Media;
     using System.Windows.Threading;
@@ -10,7 +11,7 @@ namespace MarketWatch.Shared
     /// whole process. The instance members live on the one object that GETInstance returns.
     /// </summary>
     [Serializable]
-    internal class SessionData
+    public class SessionData
     {
         public string VersionNo { get; set; }
         /// <summary>
@@ -78,7 +79,10 @@ namespace MarketWatch.Shared
         public int DefaultMaxValue = 12;
         public bool IsInstTerminal { get; set; }
         public bool IsBowTerminal { get; set; }
-        public bool IsInstMenuVisisble { get; set; }
+        private bool isInstMenuVisisble;
+        /// <summary>Screens that follow the institution menu refresh through OnInstitutionMenuVisisbleChange.</summary>
+        public bool IsInstMenuVisisble { get => isInstMenuVisisble; set { isInstMenuVisisble = value; OnInstitutionMenuVisisbleChange?.Invoke(); } }
+        public static event Action OnInstitutionMenuVisisbleChange;
         public ushort IsPeerConnected { get; set; } = 0;
         public bool IsGracefullLoggedOff { get; set; }
         public DateTime TodaysDateTime { get; set; }
@@ -97,6 +101,11 @@ namespace MarketWatch.Shared
         public int MaxMessageTag { get; set; }
         public int MaxTimeBasedMessageTag { get; set; }
         public string SelectedTouchLineScripID { get; set; }
+        /// <summary>The index codes of the SENSEX (the indices broadcast sends it as code 1) and BANKEX.</summary>
+        public int SensexTokenNo { get; set; } = 1;
+        public int BankexTokenNo { get; set; }
+        /// <summary>Set when the password-expiry step of an institution login is done.</summary>
+        public static AutoResetEvent PasswordExpiryMessageSent = new AutoResetEvent(false);
         public long SelectedTouchLineScripCode { get; set; }
         public int InstId { get; set; }
         public string InstName { get; set; }
@@ -145,10 +154,11 @@ namespace MarketWatch.Shared
         private bool isInstServerConnected;
 
         /// <summary>
-        /// The constructor is private, so GETInstance is the only way to get an object.
+        /// The constructor is protected (the other names of the session derive from this class), so
+        /// GETInstance is the only way to get an object.
         /// SESSIONID_MULTIPLIER is set to 100000 for that object.
         /// </summary>
-        private SessionData()
+        protected SessionData()
         {
             SESSIONID_MULTIPLIER = 100000;
         }

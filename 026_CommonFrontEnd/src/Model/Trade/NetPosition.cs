@@ -4,6 +4,8 @@ using System.Windows;
 
 namespace CommonFrontEnd.Model.Trade
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using MainWindow = MarketWatch.Shared.SessionData;
     /// <summary>
     /// Plain data holder for one instrument's position with no change notification; the SW-suffixed
     /// fields are separate totals alongside the per-row figures and are not computed here.

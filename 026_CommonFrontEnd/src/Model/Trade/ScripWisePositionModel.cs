@@ -579,7 +579,7 @@ namespace CommonFrontEnd.Model.Trade
                 // and the logged-in role is Trader or InstDealer. In every other case, including a
                 // null or empty dictionary, shortClientID is reset to an empty string, so a stale
                 // short id from an earlier client never remains.
-                if (MasterSharedMemory.objClientMasterDict != null && MasterSharedMemory.objClientMasterDict.Count > 0 && (Global.GETInstance.Role == Role.Trader.ToString() || Global.GETInstance.Role == Role.InstDealer.ToString()))
+                if (MasterSharedMemory.objClientMasterDict != null && MasterSharedMemory.objClientMasterDict.Count > 0 && (SIngletonClass.GETInstance.Role == Role.Trader.ToString() || SIngletonClass.GETInstance.Role == Role.InstDealer.ToString()))
                 {
                     // FirstOrDefault on a sequence of KeyValuePair yields a default pair whose
                     // Value is null when no client matches, so the null check below is what

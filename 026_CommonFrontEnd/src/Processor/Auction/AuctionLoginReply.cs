@@ -10,6 +10,8 @@ using System.Windows;
 
 namespace CommonFrontEnd.Processor.Auction
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using AboutUs = MarketWatch.Shared.SessionData;
     /// <summary>
     /// Applies the exchange's reply to the auction login and starts the follow-up downloads.
     /// </summary>

@@ -16,6 +16,8 @@ using System.Windows;
 
 namespace CommonFrontEnd.Processor.Auction
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using AboutUs = MarketWatch.Shared.SessionData;
     /// <summary>
     /// Handles the exchange's auction scrip download reply and builds auction request messages for
     /// the auction connection.

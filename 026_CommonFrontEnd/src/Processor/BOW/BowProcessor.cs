@@ -37,6 +37,8 @@ using static CommonFrontEnd.Processor.INST.INSTAuthenticationProcessor;
 
 namespace CommonFrontEnd.Processor.BOW
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using AppInfo = MarketWatch.Shared.SessionData;
     public class BowProcessor
     {
         //Global Variable for BOW Socket logon and send message Request

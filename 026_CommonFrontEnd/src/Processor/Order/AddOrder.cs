@@ -1,5 +1,7 @@
 namespace CommonFrontEnd.Processor.Order
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using App = MarketWatch.Shared.SessionData;
     using Constants = CommonFrontEnd.Constants;
     using BOWOrderRequest = BroadcastReceiver.BOWOrderRequest;
     using System;

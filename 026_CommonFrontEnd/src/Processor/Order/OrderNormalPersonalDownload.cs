@@ -20,6 +20,8 @@ using System.Windows.Input;
 
 namespace CommonFrontEnd.Processor.Order
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using GLOBALMemoryCache = MarketWatch.Shared.SessionData;
     using Limit = CommonFrontEnd.SharedMemories.Limit;
     /// <summary>
     /// Normal Order Donwload Processor

@@ -16,6 +16,8 @@ using system = System.Windows;
 
 namespace CommonFrontEnd.Processor.Order
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using GETAccess = MarketWatch.Shared.SessionData;
     /// <summary>
     /// Wraps one of two request converters: the legacy converter for OrderNomralRequest, or the
     /// order-model converter for OrderModel and back-office requests. Each constructor sets only

@@ -19,6 +19,8 @@ using BroadcastMaster;
 
 namespace CommonFrontEnd.Processor.Order
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using GLOBALMemoryCache = MarketWatch.Shared.SessionData;
     using Limit = CommonFrontEnd.SharedMemories.Limit;
    /// <summary>
    /// Handles return stop-loss downloads directly and stop-loss downloads on behalf of

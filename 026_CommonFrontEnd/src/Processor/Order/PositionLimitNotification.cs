@@ -12,6 +12,8 @@ using System.Windows;
 /// </summary>
 namespace CommonFrontEnd.Processor.Order
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using GETApplicationInformation = MarketWatch.Shared.SessionData;
     /// <summary>
     /// CommonFrontEnd.Processor.Order.PositionLimitNotification (IOrderUMSProcessor)
     /// </summary>

@@ -13,6 +13,8 @@ using CommonFrontEnd.ViewModel;
 
 namespace CommonFrontEnd.Processor.Trade
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using GlobalDataManager = MarketWatch.Shared.SessionData;
     /// <summary>
     /// Shared conversion from exchange trade replies to TradeUMS records for the trader and admin
     /// screens, for both download (Controller) and online (ControllerOnline) states.

@@ -19,6 +19,8 @@ using MarketWatch;
 
 namespace CommonFrontEnd.Processor.Trade
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using MainWindow = MarketWatch.Shared.SessionData;
     #region Trader Personal Download
     public class TraderTradePersonalDownload : IRequestProcessor, IResponseProcessor
     {

@@ -5,6 +5,8 @@ using System.Windows.Input;
 
 namespace CommonFrontEnd.View.DigitalClock
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using Configurations = MarketWatch.Shared.SessionData;
     public partial class CustomLockScreen : Window
     {
         public CustomLockScreen()

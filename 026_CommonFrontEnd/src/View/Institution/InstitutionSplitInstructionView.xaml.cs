@@ -1,5 +1,7 @@
 namespace CommonFrontEnd.View.Institution
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using TerminalDetails = MarketWatch.Shared.SessionData;
     using CommonFrontEnd.ViewModel;
     using System;
     using System.Windows;

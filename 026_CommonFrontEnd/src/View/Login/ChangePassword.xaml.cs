@@ -13,6 +13,8 @@ using CommonFrontEnd.ViewModel;
 
 namespace CommonFrontEnd.View.Login
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using ServiceLocator = MarketWatch.Shared.SessionData;
     /// <summary>
     /// Interaction logic for ChangePassword.xaml
     /// </summary>

@@ -7,6 +7,8 @@ using System.Windows.Input;
 
 namespace CommonFrontEnd.View.Login
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using mw = MarketWatch.Shared.SessionData;
     /// <summary>
     /// Interaction logic for ChangePasswordBOW.xaml
     /// </summary>

@@ -8,6 +8,8 @@ using System.Windows.Controls.Primitives;
 using System.Windows.Input;
 namespace CommonFrontEnd.View.Trade
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using UserLoginDetails = MarketWatch.Shared.SessionData;
     /// <summary>
     /// Interaction logic for NetPositionClientWise.xaml
     /// </summary>

@@ -1,5 +1,7 @@
 namespace CommonFrontEnd.View.Trade
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using Configurations = MarketWatch.Shared.SessionData;
     using System;
     using System.ComponentModel;
     using System.Windows;

@@ -6,6 +6,8 @@ using System.Windows;
 using System.Windows.Input;
 namespace CommonFrontEnd.View.Trade
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using UserLoginDetails = MarketWatch.Shared.SessionData;
     /// <summary>
     /// Interaction logic for Saudas_Admin.xaml
     /// </summary>

@@ -19,6 +19,8 @@ using static CommonFrontEnd.Common.CommonFunctions;
 
 namespace CommonFrontEnd.ViewModel.Admin
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using SingletonClass = MarketWatch.Shared.SessionData;
     /// <summary>
     /// View model for the scrip block/unblock admin window. It edits one entitlement record at a
     /// time, for the member or for one trader. Each record is stored in

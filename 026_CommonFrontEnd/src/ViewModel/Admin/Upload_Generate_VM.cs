@@ -14,6 +14,8 @@ using System.Windows;
 
 namespace CommonFrontEnd.ViewModel.Admin
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using ServerConfigurationInfo = MarketWatch.Shared.SessionData;
     class Upload_Generate_VM: BaseViewModel
     {   
         private DateTime expiryDate;

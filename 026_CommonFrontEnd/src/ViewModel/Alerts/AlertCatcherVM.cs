@@ -29,6 +29,8 @@ using static CommonFrontEnd.Common.CommonFunctions;
 
 namespace CommonFrontEnd.ViewModel.Alerts
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using DateTimeHelper = MarketWatch.Shared.SessionData;
     public class AlertCatcherVM
     {
         #region declarations

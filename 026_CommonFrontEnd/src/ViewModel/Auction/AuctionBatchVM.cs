@@ -16,6 +16,8 @@ using 슥;
 
 namespace CommonFrontEnd.ViewModel.Auction
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using CMemory = MarketWatch.Shared.SessionData;
     /// <summary>
     /// View model for the auction batch window. It holds the grid rows, the send queue and the
     /// button states. It is reached through getinstance, and several static fields are shared with

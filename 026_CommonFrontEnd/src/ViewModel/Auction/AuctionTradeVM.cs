@@ -206,10 +206,10 @@ namespace CommonFrontEnd.ViewModel.Auction
         private string gridLinesVisibility = b.wn.쌜쌠();
         public AuctionTradeVM()
         {
-            if (CommonFrontEnd.Environment.GETInstance.Role.ToLower() == b.wn.싧쌆())
+            if (CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.Role.ToLower() == b.wn.싧쌆())
             {
                 UpdateAuctionTradeCheckbocVisiblity = b.wn.쌢싊();
-                string AuctionTradeCheckboxFlag = CommonFrontEnd.Environment.GETInstance.UpdateAuctionTradeinAd2TRflag;
+                string AuctionTradeCheckboxFlag = CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.UpdateAuctionTradeinAd2TRflag;
                 // The flag is reset and then set only when the stored environment value matches.
                 // Non-admin roles get the alternative visibility value.
                 UpdateAuctionTradeinAd2TRchkbox = false;
@@ -340,7 +340,7 @@ namespace CommonFrontEnd.ViewModel.Auction
 
                 // The file name joins the member id, the trader id padded to three digits (7
                 // becomes "007") and the formatted date.
-                string strFileName = String.Format(b.wn.쌇쌀(), CommonFrontEnd.Environment.GETInstance.MemberId.ToString() + CommonFrontEnd.Environment.GETInstance.TraderId.ToString().PadLeft(3, '0') + CommonFunctions.GetDate().ToString(b.wn.슻싩()));
+                string strFileName = String.Format(b.wn.쌇쌀(), CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.MemberId.ToString() + CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.TraderId.ToString().PadLeft(3, '0') + CommonFunctions.GetDate().ToString(b.wn.슻싩()));
 
                 file.FileName = file.FileName + strFileName + b.wn.쌒신();
                 // Any earlier export with the same name is removed, so each export starts as a new
@@ -407,9 +407,9 @@ namespace CommonFrontEnd.ViewModel.Auction
 
             // Only admins write the checkbox state back to the environment, and that happens when
             // the window closes.
-            if (CommonFrontEnd.Environment.GETInstance.Role.ToUpper() == Enumerations.Role.Admin.ToString().ToUpper())
+            if (CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.Role.ToUpper() == Enumerations.Role.Admin.ToString().ToUpper())
             {
-                CommonFrontEnd.Environment.GETInstance.UpdateAuctionTradeinAd2TRflag = UpdateAuctionTradeinAd2TRchkbox.ToString();
+                CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.UpdateAuctionTradeinAd2TRflag = UpdateAuctionTradeinAd2TRchkbox.ToString();
             }
         }
 

@@ -10,6 +10,8 @@ using CommonFrontEnd.ViewModel.Institution;
 
 namespace CommonFrontEnd.ViewModel.DigitalClock
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using VM = MarketWatch.Shared.SessionData;
     public class CustomDigitalWindowVM : BaseViewModel
     {
         private DispatcherTimer timerForClock = null;

@@ -1,5 +1,7 @@
 namespace CommonFrontEnd.ViewModel.Institution
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using GlobalDataCache = MarketWatch.Shared.SessionData;
     using CommonFrontEnd.Common;
     using CommonFrontEnd.Model.ETIMessageStructure;
     using CommonFrontEnd.Model.Institution;

@@ -13,6 +13,8 @@ using CommonFrontEnd.View.Institution;
 
 namespace CommonFrontEnd.ViewModel.Institution
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using UserSettings = MarketWatch.Shared.SessionData;
     public class AllocationReportVM : BaseViewModel
     {
         #region Fields & Properties

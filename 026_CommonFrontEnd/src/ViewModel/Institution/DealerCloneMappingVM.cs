@@ -19,6 +19,8 @@ using CommonFrontEnd.View.Institution;
 
 namespace CommonFrontEnd.ViewModel.Institution
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using INSTMemory = MarketWatch.Shared.SessionData;
     /// <summary>
     /// Selects target dealers to receive a copy of a source dealer's trades and sends the mapping
     /// request; list, title and message state are static and shared across instances.

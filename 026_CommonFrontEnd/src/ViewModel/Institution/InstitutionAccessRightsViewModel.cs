@@ -12,6 +12,8 @@ using System.Windows;
 
 namespace CommonFrontEnd.ViewModel.Institution
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using CommonDataContext = MarketWatch.Shared.SessionData;
     public class InstitutionAccessRightsViewModel
     {
         public static InstitutionAccessRights objInstitutionAccessRights = null;

@@ -22,6 +22,8 @@ using SubscribeList;
 
 namespace CommonFrontEnd.ViewModel.Institution
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using InstitutionManagementsViewModel = MarketWatch.Shared.SessionData;
     using AccessRights = CommonFrontEnd.Model.Institution.AccessRights;
     public class InstitutionParentInstructionViewModel : BaseViewModel
     {

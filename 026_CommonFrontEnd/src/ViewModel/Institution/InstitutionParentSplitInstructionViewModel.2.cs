@@ -20,6 +20,8 @@ using Finisar.SQLite;
 
 namespace CommonFrontEnd.ViewModel.Institution
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using INSTSharedMemory = MarketWatch.Shared.SessionData;
     public partial class InstitutionParentSplitInstructionViewModel : BaseViewModel
     {
         #region Functions

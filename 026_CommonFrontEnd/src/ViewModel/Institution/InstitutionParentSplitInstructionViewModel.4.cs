@@ -1,5 +1,7 @@
 namespace CommonFrontEnd.ViewModel.Institution
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using SessionState = MarketWatch.Shared.SessionData;
     using System;
     using System.Collections.Generic;
     using System.Collections.ObjectModel;

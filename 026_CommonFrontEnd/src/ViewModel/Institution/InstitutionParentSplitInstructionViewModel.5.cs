@@ -12,6 +12,7 @@ namespace CommonFrontEnd.ViewModel.Institution
 	using System.Collections.Generic;
 	using System.IO;
 	using System.Text;
+	using static MarketWatch.Shared.SessionData;
 	using System.Windows;
 
 

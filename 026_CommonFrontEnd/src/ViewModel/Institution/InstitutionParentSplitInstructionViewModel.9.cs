@@ -9,6 +9,7 @@ using System.Windows;
 
 #region MarketWatch NameSpace
 using CommonFrontEnd.Common;
+using CommonFrontEnd.Global;
 using CommonFrontEnd.Model.Institution;
 #endregion
 #endregion

@@ -20,6 +20,8 @@ using System.Windows.Input;
 
 namespace CommonFrontEnd.ViewModel.Institution
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using GlobalDataAttributesForTWS = MarketWatch.Shared.SessionData;
     public partial class InstitutionSplitInstructionViewModel : BaseViewModel
     {
         #region Constructor/Destructor

@@ -13,6 +13,8 @@ using Utilities;
 using SpeechSynthesizer = System.Speech.Synthesis.SpeechSynthesizer;
 namespace CommonFrontEnd.ViewModel.Institution
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using IFSAgent = MarketWatch.Shared.SessionData;
     public partial class InstitutionSplitInstructionViewModel : BaseViewModel
     {
         #region Function

@@ -4,6 +4,7 @@ using System;
 using CommonFrontEnd.SharedMemories;
 using System.Linq;
 using System.Windows;
+using static MarketWatch.Shared.SessionData;
 
 namespace CommonFrontEnd.ViewModel.Institution
 {

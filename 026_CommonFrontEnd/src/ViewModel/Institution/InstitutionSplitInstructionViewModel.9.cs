@@ -18,6 +18,8 @@ using System.Text.RegularExpressions;
 
 namespace CommonFrontEnd.ViewModel.Institution
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using InstitutionMainWindowVM = MarketWatch.Shared.SessionData;
     public partial class InstitutionSplitInstructionViewModel : BaseViewModel
     {
         #region Properties

@@ -16,6 +16,8 @@ using System.Windows;
 
 namespace CommonFrontEnd.ViewModel.Institution
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using ScripFormBaseViewModel = MarketWatch.Shared.SessionData;
     public partial class InstitutionSplitInstructionViewModel : BaseViewModel
     {
         #region Declaration

@@ -685,8 +685,8 @@ namespace CommonFrontEnd.ViewModel.Institution
 
                 mapping.TargetMember = -1;
                 mapping.TargetTrader = -1;
-                mapping.SourceMember = SocketConnection.SocketManager.GETInstance.InstId;
-                mapping.SourceTrader = SocketConnection.SocketManager.GETInstance.DealerId;
+                mapping.SourceMember = CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.InstId;
+                mapping.SourceTrader = CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.DealerId;
                 mapping.RandomKey = 0;
                 mapping.MapDealerID = mappedTrader.DealerIdentifier;
                 mapping.MapSessionID = mappedTrader.MappedTraderIdentifier;

@@ -11,6 +11,8 @@ using CommonFrontEnd.SharedMemories;
 using Utilities;
 namespace CommonFrontEnd.ViewModel.Institution
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using LogInController = MarketWatch.Shared.SessionData;
     public partial class InstitutionSplitInstructionViewModel : BaseViewModel
     {
         #region Methods

@@ -15,6 +15,8 @@ using System.Windows.Input;
 
 namespace CommonFrontEnd.ViewModel.Order
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using GlobalOrderRelated = MarketWatch.Shared.SessionData;
     /// <summary>
     /// View model behind the odd-lot grab screen. The symbol and code pickers, the buy and sell
     /// grids, and the hand-off to the odd-lot order entry screen all run through the properties

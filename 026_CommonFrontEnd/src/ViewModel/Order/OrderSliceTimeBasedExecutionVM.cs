@@ -14,6 +14,8 @@ using CommonFrontEnd.ViewModel.Order;
 
 namespace CommonFrontEnd.ViewModel.Order
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using SettingsViewModel = MarketWatch.Shared.SessionData;
     /// <summary>
     /// View model for the time-based slice execution window. A single shared instance is reached
     /// through GetInstance.

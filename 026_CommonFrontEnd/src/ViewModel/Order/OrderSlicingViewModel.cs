@@ -21,6 +21,8 @@ using static CommonFrontEnd.Common.Enumerations;
 
 namespace CommonFrontEnd.ViewModel.Order
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using SessionMemory = MarketWatch.Shared.SessionData;
     /// <summary>
     /// View model for the order slicing window. It splits one equity order into full-size and
     /// partial slices, either sent at once (Normal) or given a fire time each (TimeBased), and

@@ -15,6 +15,8 @@ using CommonFrontEnd.View.Settings;
 
 namespace CommonFrontEnd.ViewModel.Settings
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using Environment = MarketWatch.Shared.SessionData;
     class INSTAuthenticationVM : BaseViewModel
     {
 

@@ -21,6 +21,8 @@ using System.Windows.Input;
 
 namespace CommonFrontEnd.ViewModel.Touchline
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using BowEnums = MarketWatch.Shared.SessionData;
     public partial class MarketWatchVM : INotifyPropertyChanged
     {
         public static string GroupComboSelectedItem

@@ -26,6 +26,8 @@ using CommonFrontEnd.ViewModel;
 
 namespace CommonFrontEnd.ViewModel.Touchline
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using WindowsService = MarketWatch.Shared.SessionData;
     public partial class MarketWatchVM : INotifyPropertyChanged
     {
         #region Methods

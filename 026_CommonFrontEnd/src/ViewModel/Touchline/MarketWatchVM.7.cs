@@ -18,6 +18,8 @@ using CommonFrontEnd.Model.Order;
 
 namespace CommonFrontEnd.ViewModel.Touchline
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using SessionClock = MarketWatch.Shared.SessionData;
     public partial class MarketWatchVM : INotifyPropertyChanged
 	{
 		/// <summary>

@@ -12,6 +12,8 @@ using System.Windows;
 
 namespace CommonFrontEnd.ViewModel.Touchline
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using TouchlineSocketDataService = MarketWatch.Shared.SessionData;
     public partial class MarketWatchVM : INotifyPropertyChanged
     {
         /// <summary>

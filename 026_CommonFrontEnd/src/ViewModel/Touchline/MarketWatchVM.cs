@@ -23,6 +23,8 @@ using Utilities.UtilitiesHelper;
 
 namespace CommonFrontEnd.ViewModel.Touchline
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using world = MarketWatch.Shared.SessionData;
     public partial class MarketWatchVM : INotifyPropertyChanged
     {
         #region Variable Declartion

@@ -14,6 +14,8 @@ using System.Data;
 
 namespace CommonFrontEnd.ViewModel.Trade
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using userDetails = MarketWatch.Shared.SessionData;
     public class GroupWiseLimitsVM : BaseViewModel 
     {
         #region Members

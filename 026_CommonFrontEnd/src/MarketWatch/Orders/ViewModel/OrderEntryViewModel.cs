@@ -15,6 +15,8 @@ using CommonFrontEnd.ViewModel;
 
 namespace MarketWatch.Orders.ViewModel
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using UtilityHelper = MarketWatch.Shared.SessionData;
     partial class OrderEntryViewModel : BaseViewModel
     {        
         #region "Local Functions"

@@ -10,6 +10,8 @@ using System.Text.RegularExpressions;
 
 namespace MarketWatch.ViewModel.OTP
 {
+   // The login session (MarketWatch.Shared.SessionData) read under another name.
+   using CompanyCredentialsVM = MarketWatch.Shared.SessionData;
    internal class AdminOTPSendVM : BaseViewModel
     {
         private RelayCommand _CloseWindowsOnEscape;

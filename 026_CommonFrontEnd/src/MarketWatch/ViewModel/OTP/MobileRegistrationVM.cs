@@ -10,6 +10,8 @@ using CommonFrontEnd.ViewModel;
 
 namespace MarketWatch.ViewModel.OTP
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using CompanyCredentialsVM = MarketWatch.Shared.SessionData;
     /// <summary>
     /// View model for the window where a trader registers mobile numbers and an e-mail before
     /// logging on. Submitting sends a logon request with registration details attached.

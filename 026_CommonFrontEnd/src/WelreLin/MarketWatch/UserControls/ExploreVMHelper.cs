@@ -8,6 +8,8 @@ using System.Linq;
 
 namespace WelreLin.MarketWatch.UserControls
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using InitialDataManager = global::MarketWatch.Shared.SessionData;
     using Constants = CommonFrontEnd.Constants;
     partial class ExploreVMHelper : CommonFrontEnd.ViewModel.BaseViewModel
     {

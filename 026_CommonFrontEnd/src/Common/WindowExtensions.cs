@@ -33,6 +33,15 @@ namespace CommonFrontEnd.Common
             SetWindowPos(hwnd, IntPtr.Zero, 0, 0, 0, 0, SWP_NOMOVE | SWP_NOSIZE | SWP_NOZORDER | SWP_FRAMECHANGED);
         }
 
+        // The window-place helpers of CommonFunctions, also called on the window itself.
+        public static void SetWindowsLocation(this Window window) => CommonFunctions.SetWindowsLocation(window);
+
+        public static void GetWindowsLocation(this Window window) => CommonFunctions.GetWindowsLocation(window);
+
+        public static void GetWindowsLocationForTradeTicker(this Window window) => CommonFunctions.GetWindowsLocationForTradeTicker(window);
+
+        public static void AddInWindowsDict(this Window window) => CommonFunctions.AddInWindowsDict(window);
+
         public static void HideMinimizeAndMaximizeButtons(this Window window) => SetStyle(window, GWL_STYLE, 0, WS_MINIMIZEBOX | WS_MAXIMIZEBOX);
 
         public static void HideMinMaxButtons(this Window window) => HideMinimizeAndMaximizeButtons(window);

@@ -13,6 +13,7 @@ using System.Windows.Baml2006;
 using System.Windows.Media;
 using static CommonFrontEnd.Common.Enumerations;
 using Utilities;
+using CommonFunctions = CommonFrontEnd.Common.CommonFunctions;
 using SharedMemories = CommonFrontEnd.SharedMemories;
 
 namespace NextGenOrderEntry

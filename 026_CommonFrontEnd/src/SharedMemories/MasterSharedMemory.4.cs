@@ -10,6 +10,7 @@ using static CommonFrontEnd.Common.Enumerations.Order;
 using CommonFrontEnd.Model.Admin;
 using CommonFrontEnd.Model.Trade;
 using Utilities;
+using CommonFunctions = CommonFrontEnd.Common.CommonFunctions;
 using static CommonFrontEnd.Common.Enumerations;
 
 namespace CommonFrontEnd.SharedMemories

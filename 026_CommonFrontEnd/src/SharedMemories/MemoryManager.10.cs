@@ -7,6 +7,7 @@ using CommonFrontEnd.Model.Trade;
 using CommonFrontEnd.Processor.Auction;
 using CommonFrontEnd.Processor.Trade;
 using CommonFrontEnd.View.Auction;
+using AuctionPending = CommonFrontEnd.View.Auction.AuctionPending;
 using CommonFrontEnd.View.Order;
 using CommonFrontEnd.View.Trade;
 using CommonFrontEnd.ViewModel;

@@ -23,6 +23,7 @@ using CommonFrontEnd.Model.Admin;
 using CommonFrontEnd.ViewModel.DigitalClock;
 using System.Windows.Controls;
 using CommonFrontEnd.View.Auction;
+using AuctionPending = CommonFrontEnd.View.Auction.AuctionPending;
 using System.IO.Compression;
 using CommonFrontEnd.ViewModel.Admin;
 using CommonFrontEnd.ViewModel.Trade;

@@ -22,6 +22,7 @@ using System.Runtime.CompilerServices;
 using CommonFrontEnd.View.Institution;
 using CommonFrontEnd.ViewModel.Institution;
 using Utilities;
+using CommonFunctions = CommonFrontEnd.Common.CommonFunctions;
 using Process = System.Diagnostics.Process;
 using CommonFrontEnd.Model.BOWMessageStructure;
 using System.Text.RegularExpressions;

@@ -31,6 +31,7 @@ using System.Windows.Threading;
 using System.Windows.Shell;
 using System.Collections.Generic;
 using Utilities;
+using CommonFunctions = CommonFrontEnd.Common.CommonFunctions;
 using System.Net.Http;
 using System.Net.Http.Headers;
 using Microsoft.Win32;

@@ -36,6 +36,7 @@ using System.Windows.Controls;
 using System.Windows.Input;
 using System.Windows.Threading;
 using Utilities;
+using CommonFunctions = CommonFrontEnd.Common.CommonFunctions;
 
 using CommonFrontEnd.Model.Trade;
 

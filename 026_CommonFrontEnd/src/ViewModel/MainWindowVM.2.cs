@@ -24,6 +24,7 @@ using System.ComponentModel;
 using Microsoft.Win32;
 using System.Diagnostics.Eventing.Reader;
 using Utilities;
+using CommonFunctions = CommonFrontEnd.Common.CommonFunctions;
 using System.Security.Cryptography;
 using System.Windows.Automation;
 

@@ -19,6 +19,7 @@ using System.Security;
 using System.Text;
 using System.Xml.Serialization;
 using Utilities;
+using CommonFunctions = CommonFrontEnd.Common.CommonFunctions;
 using System.Speech.Synthesis;
 using System.Drawing;
 using Application = System.Windows.Application;

@@ -21,6 +21,7 @@ using CommonFrontEnd.ViewModel;
 using CommonFrontEnd.ViewModel.Order;
 using Renci.SshNet;
 using Utilities;
+using CommonFunctions = CommonFrontEnd.Common.CommonFunctions;
 
 namespace CommonFrontEnd.ViewModel
 {

@@ -9,6 +9,7 @@ using System;
 using System.Linq;
 using System.Windows;
 using Utilities;
+using CommonFunctions = CommonFrontEnd.Common.CommonFunctions;
 using MessageBox = System.Windows.MessageBox;
 
 namespace  슥

@@ -9,6 +9,7 @@ using CommonFrontEnd.SharedMemories;
 using CommonFrontEnd.View.Order;
 using CommonFrontEnd.ViewModel;
 using Utilities;
+using CommonFunctions = CommonFrontEnd.Common.CommonFunctions;
 using Global = CommonFrontEnd.Global;
 
 

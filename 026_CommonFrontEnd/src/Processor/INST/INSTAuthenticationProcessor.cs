@@ -26,6 +26,8 @@ using CommonFrontEnd.View.OtherTerminal;
 
 namespace CommonFrontEnd.Processor.INST
 {
+    // The change-password window, not the processor of the same name.
+    using ChangePassword = CommonFrontEnd.View.Login.ChangePassword;
 
     /// <summary>
     /// Terminal-side handler for INST messages with the exchange server. Each Process...Request

@@ -2,10 +2,11 @@ using CommonFrontEnd.Common;
 using CommonFrontEnd.ViewModel.Institution;
 using System.Windows;
 using System.Windows.Input;
-using MainWindow = CommonFrontEnd.ViewModel.MainWindowVM;
 
 namespace CommonFrontEnd.View.Institution
 {
+    using MainWindow = CommonFrontEnd.ViewModel.MainWindowVM;
+
     public partial class BrokerEmpanelmentView
     {
         public BrokerEmpanelmentView()

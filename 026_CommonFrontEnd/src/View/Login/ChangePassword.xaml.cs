@@ -5,6 +5,7 @@ using BroadcastHelper;
 using CommonFrontEnd.Processor;
 using CommonFrontEnd.Processor.INST;
 using Utilities;
+using CommonFunctions = CommonFrontEnd.Common.CommonFunctions;
 using CommonFrontEnd.Common;
 using System.Windows.Media.Animation;
 using Renci.SshNet;

@@ -8,6 +8,7 @@ namespace CommonFrontEnd.View.Login
     using CommonFrontEnd.Processor;
     using CommonFrontEnd.Processor.INST;
     using Utilities;
+    using CommonFunctions = CommonFrontEnd.Common.CommonFunctions;
     using CommonFrontEnd.Common;
     using System.Windows.Media.Animation;
     using Renci.SshNet;

@@ -24,6 +24,7 @@ using CommonFrontEnd.View.Settings;
 using CommonFrontEnd.ViewModel.DigitalClock;
 using CommonFrontEnd.ViewModel.Profiling;
 using Utilities;
+using CommonFunctions = CommonFrontEnd.Common.CommonFunctions;
 using static CommonFrontEnd.Common.CommonFunctions;
 
 

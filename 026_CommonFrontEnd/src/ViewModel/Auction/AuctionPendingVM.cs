@@ -292,14 +292,14 @@ namespace CommonFrontEnd.ViewModel.Auction
                 NotifyPropertyChanged("GridLinesVisibility");
             }
         }
-        static AuctionPending Auction_window = null;
+        static View.Auction.AuctionPending Auction_window = null;
 
         /// <summary>
         /// Gridlines Visibility in Pending Grid
         /// </summary>
         private void GridLinesMenuClick()
         {
-            AuctionPending objauction = Application.Current.Windows.OfType<AuctionPending>().FirstOrDefault();
+            View.Auction.AuctionPending objauction = Application.Current.Windows.OfType<View.Auction.AuctionPending>().FirstOrDefault();
             if (objauction != null)
             {
                 string pendingGridLinesVisibility = GridLinesVisibility;
@@ -353,7 +353,7 @@ namespace CommonFrontEnd.ViewModel.Auction
                     IntermediateWindowOpen = true;
                 }
 
-                Auction_window = Application.Current.Windows.OfType<AuctionPending>().FirstOrDefault();
+                Auction_window = Application.Current.Windows.OfType<View.Auction.AuctionPending>().FirstOrDefault();
                 if (Auction_window != null)
                 {
                     CommonFunctions.RemoveFromWindowsDict(Auction_window?.Name);
@@ -544,7 +544,7 @@ namespace CommonFrontEnd.ViewModel.Auction
         private void OnEscapeKeyPress(object param)
         {
             txtReply = string.Empty;
-            Auction_window = Application.Current.Windows.OfType<AuctionPending>().FirstOrDefault();
+            Auction_window = Application.Current.Windows.OfType<View.Auction.AuctionPending>().FirstOrDefault();
             CommonFunctions.SetWindowsLocation(Auction_window);
             if (Auction_window.Owner != null)
             {
@@ -558,7 +558,7 @@ namespace CommonFrontEnd.ViewModel.Auction
         public void AuctionRateKeyCommandClick(object param)
         {
             if (Auction_window == null)
-                Auction_window = Application.Current.Windows.OfType<AuctionPending>().FirstOrDefault();
+                Auction_window = Application.Current.Windows.OfType<View.Auction.AuctionPending>().FirstOrDefault();
 
             long scripCode = 0;
             string replyMessage = string.Empty, replyMessage2 = string.Empty;
@@ -594,7 +594,7 @@ namespace CommonFrontEnd.ViewModel.Auction
         public void AuctionQtyKeyCommandClick(object param)
         {
             if (Auction_window == null)
-                Auction_window = Application.Current.Windows.OfType<AuctionPending>().FirstOrDefault();
+                Auction_window = Application.Current.Windows.OfType<View.Auction.AuctionPending>().FirstOrDefault();
 
             long scripCode = 0;
             string replymsg = LS.E_NOT_AVAILABLE;
@@ -763,7 +763,7 @@ namespace CommonFrontEnd.ViewModel.Auction
         private void OnFocusTopandBottom(object param)
         {
             if (Auction_window == null)
-                Auction_window = Application.Current.Windows.OfType<AuctionPending>().FirstOrDefault();//TKT4256
+                Auction_window = Application.Current.Windows.OfType<View.Auction.AuctionPending>().FirstOrDefault();//TKT4256
 
             if (!string.IsNullOrEmpty(param.ToString()))
             {
@@ -1167,7 +1167,7 @@ namespace CommonFrontEnd.ViewModel.Auction
             else if (SelectedValue != null && SelectedValue.Count > 1)
             {
                 ClearSelectedValues();
-                DataGrid objGrid = Application.Current.Windows.OfType<AuctionPending>().FirstOrDefault().dgData;
+                DataGrid objGrid = Application.Current.Windows.OfType<View.Auction.AuctionPending>().FirstOrDefault().dgData;
                 objGrid.UnselectAllCells();
                 txtReply = LS.E_MULTIPLE_SELECTION_FOR_CHANGE_KEY_OPERATION;
             }
@@ -1223,7 +1223,7 @@ namespace CommonFrontEnd.ViewModel.Auction
                 UtilityAuctionDetails.AuctionScripCode = SelectedRow.ScripCode_l;
                 if (!string.IsNullOrEmpty(UtilityAuctionDetails.AuctionScripCode))
                 {
-                    AuctionPending objAuctionPending = Application.Current.Windows.OfType<AuctionPending>().FirstOrDefault();
+                    View.Auction.AuctionPending objAuctionPending = Application.Current.Windows.OfType<View.Auction.AuctionPending>().FirstOrDefault();
                     if (objAuctionPending != null)
                     {
                         CommonFunctions.RemoveFromWindowsDict(objAuctionPending?.Name);
@@ -1288,7 +1288,7 @@ namespace CommonFrontEnd.ViewModel.Auction
             }
             LtpCutOofValues = new Dictionary<int, string>();
 
-            Auction_window = Application.Current.Windows.OfType<AuctionPending>().FirstOrDefault();
+            Auction_window = Application.Current.Windows.OfType<View.Auction.AuctionPending>().FirstOrDefault();
 
 
             AuctionOrderBaseProcessor.AuctionOrderResponseReceived += new Action<object, string>(objPendingIOE_AuOrderResponseReceived);
@@ -1458,7 +1458,7 @@ namespace CommonFrontEnd.ViewModel.Auction
                 CommonFrontEnd.SharedMemories.MasterSharedMemory.oDataAccessLayer1.OpenConnection(1);
 
                 DataGrid objGrid = null;
-                objGrid = Application.Current.Windows.OfType<AuctionPending>().FirstOrDefault().dgData;
+                objGrid = Application.Current.Windows.OfType<View.Auction.AuctionPending>().FirstOrDefault().dgData;
 
 
                 bool isExists = CommonFunctions.CheckForDefaultProfile(LS.SEMW3_Auction_Pending);
@@ -1686,7 +1686,7 @@ namespace CommonFrontEnd.ViewModel.Auction
         }
         void SaveColProfileToDb()
         {
-            DataGrid objGrid = Application.Current.Windows.OfType<AuctionPending>().FirstOrDefault().dgData;
+            DataGrid objGrid = Application.Current.Windows.OfType<View.Auction.AuctionPending>().FirstOrDefault().dgData;
             ObservableCollection<DataGridColumn> objDataGridColumnCollection = objGrid.Columns;
 
 
@@ -1780,7 +1780,7 @@ namespace CommonFrontEnd.ViewModel.Auction
                 //code to Fetch the profiles
                 ColumnProfilingVM.FetchColumnsFromMemory(Profilename, LS.SEMW3_Auction_Pending);
 
-                DataGrid objGrid = Application.Current.Windows.OfType<AuctionPending>().FirstOrDefault().dgData;
+                DataGrid objGrid = Application.Current.Windows.OfType<View.Auction.AuctionPending>().FirstOrDefault().dgData;
                 ObservableCollection<DataGridColumn> objDataGridColumnCollection = objGrid.Columns;
 
 

@@ -9,6 +9,7 @@ using static CommonFrontEnd.Common.Enumerations.Order;
 using CommonFrontEnd.Controller;
 using CommonFrontEnd.SharedMemories;
 using Utilities;
+using CommonFunctions = CommonFrontEnd.Common.CommonFunctions;
 namespace CommonFrontEnd.ViewModel.Institution
 {
     // The login session (MarketWatch.Shared.SessionData) read under another name.

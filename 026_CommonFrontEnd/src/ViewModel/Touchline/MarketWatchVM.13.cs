@@ -29,6 +29,8 @@ using System.Windows.Controls.Primitives;
 using System.Windows.Input;
 using System.Windows.Interop;
 using Utilities;
+using UserDetails = CommonFrontEnd.Global.UserDetails;
+using CommonFunctions = CommonFrontEnd.Common.CommonFunctions;
 using static CommonFrontEnd.SharedMemories.MasterSharedMemory;
 using Timer = System.Timers.Timer;
 

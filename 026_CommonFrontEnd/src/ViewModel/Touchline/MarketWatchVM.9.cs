@@ -16,6 +16,7 @@ using System.Windows.Media;
 using System.Windows.Threading;
 using System.Xml.Serialization;
 using Utilities;
+using CommonFunctions = CommonFrontEnd.Common.CommonFunctions;
 
 namespace CommonFrontEnd.ViewModel.Touchline
 {

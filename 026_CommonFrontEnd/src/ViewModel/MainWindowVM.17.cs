@@ -41,6 +41,8 @@ using CommonFrontEnd.Model.Order;
 
 namespace CommonFrontEnd.ViewModel
 {
+    // The request sender, Processor.ClientRequest, under another name.
+    using ProcessContext = CommonFrontEnd.Processor.ClientRequest;
     /// <summary>
     /// This is ViewModel class for the MainWindow.xaml
     /// </summary>

@@ -8,7 +8,7 @@ namespace CommonFrontEnd.Model.Order
     /// Model for Filling Data Inthe Basket OEView page
     /// </summary>
 
-    public class BasketOEModel : BaseViewModel
+    public partial class BasketOEModel : BaseViewModel
     {
 
         public bool userBasketOrNot { get; set; }

@@ -156,6 +156,9 @@ namespace CommonFrontEnd.Model.Profiling
             }
         }
 
+        /// <summary>False for a column the profile must always show (its check box is locked).</summary>
+        public bool IsLstColumnEnabled { get; set; } = true;
+
 
         private string colFullName;
         public string ColFullName

@@ -16,6 +16,8 @@ using 슥;
 
 namespace CommonFrontEnd.ViewModel.Login
 {
+    // The request sender, Processor.ClientRequest, under another name.
+    using 싎 = CommonFrontEnd.Processor.ClientRequest;
     internal class ChangePasswordViewModel : INotifyPropertyChanged
     {
         private int cpuCount;

@@ -10,6 +10,9 @@ Partial Public Class frmDeptOrderEntryPanel
 
     Public Event ForceFullOrderSent As ForceFullOrderSentEventHandler
 
+    Public Delegate Sub OrderSentEventHandler(ByVal pstrMessage As String, ByVal pstrBuySellIndicator As String)
+    Public Delegate Sub ForceFullOrderSentEventHandler(ByVal pstrMessage As String, ByVal pstrBuySellIndicator As String)
+
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)

@@ -144,6 +144,5 @@ Partial Public Class frmFastOrderEntryPanel
         End Try
     End Sub
 
-    Private Declare Function SetFocus Lib "user32" (ByVal hWnd As IntPtr) As IntPtr
 
 End Class

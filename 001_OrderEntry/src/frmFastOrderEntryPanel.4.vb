@@ -18,9 +18,7 @@ Partial Public Class frmFastOrderEntryPanel
     Private arrOrderTypes() As String
 
     'Declare a windows API to set the focus on the control that is active
-    Private Declare Function SetFocus Lib "user32" (ByVal hWnd As IntPtr) As IntPtr
 
-    Public Property ContractInfo As Utilities.ContractBase
 
     ''' <summary>
     ''' Entry point that loads one order into the panel. Any exception is logged and the form is

@@ -11,7 +11,6 @@ Partial Public Class frmFastOrderEntryPanel
     Private parameters As String()
     Private OrderCashResponseCallbackHTTP As HTTPRequestHelper.HTTPHelper.ResponseReturned
 
-    Private Declare Function SetFocus Lib "user32" (ByVal hWnd As IntPtr) As IntPtr
 
     ''' <summary>
     ''' Submits the order. The socket is tried first and HTTP or the plain request path is the

@@ -15,7 +15,6 @@ Partial Public Class frmFastOrderEntryPanel
     ''' </summary>
     Private pstrOrderValues() As String
 
-    Private Declare Function SetFocus Lib "user32" (ByVal h As IntPtr) As IntPtr
 
     Public Function GetValuesContract() As String()
         ' The array has 43 slots, 0 to 42. Slots no branch writes stay Nothing, for example 12 and
@@ -431,6 +430,5 @@ Partial Public Class frmFastOrderEntryPanel
         End If
     End Function
 
-    Public Property ContractInfo As Utilities.ContractBase
 
 End Class

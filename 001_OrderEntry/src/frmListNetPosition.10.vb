@@ -71,12 +71,6 @@ Partial Public Class frmListNetPosition
     Private mshtColDayBookedPL As Short
 #End Region
 
-    ''' <summary>
-    ''' The explicit entry point binds the Unicode variant of SendMessage.
-    ''' </summary>
-    <DllImport("user32.dll", EntryPoint:="SendMessageW")>
-    Private Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal wMsg As UInteger, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
-    End Function
 
     ''' <summary>
     ''' Recomputes averages, MTM, total P/L and day MTM for one row from a new LTP, then writes them
@@ -471,18 +465,6 @@ Partial Public Class frmListNetPosition
         End Try
     End Sub
 
-    ''' <summary>
-    ''' Clears only the running totals. Column positions and the per-token LTP table are kept.
-    ''' </summary>
-    Private Sub ResetTotals()
-        mintTotalRowCount = 0
-        mdblTotalMTM = 0
-        mdblTotalBuyValue = 0
-        mdblTotalBookedPL = 0
-        mdblTotalSellValue = 0
-        mdblTotalPL = 0
-        mdblTotalDayMTM = 0
-    End Sub
 
     ''' <summary>
     ''' The flag is set even when neither refresh setting is on, so it stays True whether or not the

@@ -124,16 +124,6 @@ Partial Public Class frmListNetPosition
 
 #End Region 'Data Members
 
-    <System.Runtime.InteropServices.DllImport _
-       ("user32.dll", EntryPoint:="SendMessageW")> _
-    Private Shared Function SendMessage _
-    (ByVal hWnd As IntPtr, _
-     ByVal wMsg As UInteger, _
-     ByVal wParam As Integer, _
-     ByVal lParam As Integer) _
- As Integer
-
-    End Function
 
 
     Private Sub InitializeColumnIndexes()

@@ -51,9 +51,6 @@ Partial Public Class frmListNetPosition
     Private Position_NetQty As Integer
     Private Position_NetQty_2 As Integer
 
-    <DllImport("user32.dll", EntryPoint:="SendMessageW")>
-    Private Shared Function SendMessage(p0 As IntPtr, p1 As UInt32, p2 As Integer, p3 As Integer) As Integer
-    End Function
 
     ''' <summary>
     ''' Matches each snapshot record to a list row by its instrument key, updating that row or

@@ -43,10 +43,6 @@ Partial Public Class frmListNetPosition
     Private mintMTMIntradayCol As Short
     Private mintNetValueCol As Short
 
-    Private Declare Function SendMessage Lib "user32.dll" Alias _
-        "SendMessageW" (ByVal hWnd As IntPtr, ByVal msg As UInteger, _
-                        ByVal wParam As Int32, ByVal lParam As Int32) _
-        As Int32
 
     ''' <summary>
     ''' Recomputes the averages and P&amp;L for one list row from its cells, the start-of-day

@@ -45,9 +45,6 @@ Partial Public Class frmListNetPosition
 	Private 큐쿻 As String
 #End Region
 
-	<DllImport("user32.dll", EntryPoint:="SendMessageW")>
-	Private Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal msg As UInteger, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
-	End Function
 
 #Region "GRID VIEW / FIND "
 
@@ -202,6 +199,13 @@ Partial Public Class frmListNetPosition
 		큐큋 = 0
 		큐퀻 = 0
 		큐큟 = 0
+		mintTotalRowCount = 0
+		mdblTotalMTM = 0
+		mdblTotalBuyValue = 0
+		mdblTotalBookedPL = 0
+		mdblTotalSellValue = 0
+		mdblTotalPL = 0
+		mdblTotalDayMTM = 0
 	End Sub
 
 	''' <summary>

@@ -16,9 +16,6 @@ Partial Public Class frmListNetPosition
     Private m_htSelectedContracts As Hashtable
     Private m_htSelectedContractsSquareOff As Hashtable
 
-    <DllImport("user32.dll", EntryPoint:="SendMessageW")>
-    Private Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal msg As UInteger, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
-    End Function
 
     Public WriteOnly Property SetInstrumentName() As String
         Set(ByVal value As String)
@@ -36,9 +33,6 @@ Partial Public Class frmListNetPosition
             m_objPositionVM.ShowExchange = True
         End Set
     End Property
-    Private Sub frmListNetPosition_Activated(ByVal sender As Object, ByVal e As System.EventArgs)
-        Renmerioglobal.g_blnEnableEvents = False
-    End Sub
 
     Private Sub frmListNetPosition_Closing(ByVal Sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
         ' Holding the list's lock keeps the teardown below from interleaving with other code that

@@ -27,7 +27,6 @@ Partial Public Class frmListNetPosition
 
 #Region "Windows API Functions"
 
-    Private Declare Function SendMessage Lib "user32.dll" Alias "SendMessageW" (ByVal p0 As IntPtr, ByVal p1 As UInt32, ByVal p2 As Int32, ByVal p3 As Int32) As Int32
 
 #End Region
 

@@ -23,9 +23,6 @@ Partial Public Class frmListNetPosition
     Private mobjSearchEventArgs As Search.SearchEventArgs
     Private mobjScripts As ScriptCollection
 
-    <DllImport("user32.dll", EntryPoint:="SendMessageW")>
-    Private Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal msg As UInteger, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
-    End Function
 #End Region
 
 #Region "Private Methods"

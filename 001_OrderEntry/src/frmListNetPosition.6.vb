@@ -61,9 +61,6 @@ Partial Public Class frmListNetPosition
     Private mshtRowUpdateAt As Short
     Private mobjNewRecordHelper As RecordSplitter.RecordHelper
 
-    <DllImport("user32.dll", EntryPoint:="SendMessageW")>
-    Private Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal wMsg As UInteger, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
-    End Function
 #End Region
 
     Public Overloads Sub ListNetPosition(ByVal pblnGetValuesFromControl As Boolean, ByVal pblnSetPrefix As Boolean, ByVal pstrUsID As String, ByVal pstrExch As String, ByVal pstrToken As String, ByVal pobjRecordHelper As RecordSplitter.RecordHelper, ByVal pstrData As String)

@@ -48,9 +48,6 @@ Partial Public Class frmListNetPosition
 
 #End Region
 
-    <DllImport("user32.dll", EntryPoint:="SendMessageW")>
-    Private Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal msg As UInteger, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
-    End Function
 
 #Region "Truncate Values"
     'This function is specific to the list Net position window for getting the given number of decimal places without rounding the values

@@ -38,10 +38,6 @@ Partial Public Class frmListNetPosition
     Private mintTotalSellQtyForNSE As Short
     Private mintSellAvgRate As Short
 
-    <DllImport("user32.dll", EntryPoint:="SendMessageW")>
-    Private Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal Msg As UInteger,
-                                        ByVal wParam As Integer, ByVal lParam As Integer) As Integer
-    End Function
 
     ''' <summary>
     ''' Asks the server to close every listed basket that still needs cancelling, then drops both

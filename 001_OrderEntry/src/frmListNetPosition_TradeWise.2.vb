@@ -47,9 +47,6 @@ Partial Public Class frmListNetPosition_TradeWise
     Private agpr As Double
 #End Region
 
-    <System.Runtime.InteropServices.DllImport("user32.dll", EntryPoint:="SendMessageW")>
-    Private Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal msg As UInteger, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
-    End Function
 
     Private Sub frmListNetPosition_TradeWise_Closing(ByVal sender As Object, ByVal e As CancelEventArgs)
         If (modVariables.ClientMode OrElse modVariables.IsBackOffice) OrElse modVariables.MultiLegMode Then SendCloseMessage()

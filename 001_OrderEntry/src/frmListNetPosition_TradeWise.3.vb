@@ -15,8 +15,6 @@ Partial Public Class frmListNetPosition_TradeWise
     Inherits cmpForm
     Implements IBaseForm
 
-    Private Declare Function SendMessage Lib "user32.dll" Alias "SendMessageW" (ByVal hwnd As IntPtr, ByVal wMsg As UInteger,
-                                                                            ByVal wParam As Integer, ByVal lParam As Integer) As Integer
     Private mblnFuturesContract As Boolean
     Private mblnNetPosForm As Boolean
     Private mintDefaultColumnWidth As Int32()

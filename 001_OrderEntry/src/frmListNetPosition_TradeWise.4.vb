@@ -19,7 +19,6 @@ Partial Public Class frmListNetPosition_TradeWise
     Implements IBaseForm
 
 #Region "WinAPI"
-    Private Declare Function SendMessage Lib "user32.dll" Alias "SendMessageW" (ByVal hWnd As IntPtr, ByVal wMsg As UInt32, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
 #End Region
 
 #Region "Declarations"

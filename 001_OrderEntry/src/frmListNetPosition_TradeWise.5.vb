@@ -24,9 +24,6 @@ Partial Public Class frmListNetPosition_TradeWise
     Private lBuyPriceColumn As Short, lBuyQtyColumn As Short, lBuyAmountColumn As Short, lSellPriceColumn As Short, lSellQtyColumn As Short, lSellAmountColumn As Short
     Private lClosingRateColumn As Short, lTodayNetQtyColumn As Short, lTodayNetAmountColumn As Short, lNetQtyColumn As Short, lNetAmountColumn As Short, lKeyColumn As Short
 
-    <DllImport("user32.dll", EntryPoint:="SendMessageW")>
-    Private Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal wMsg As UInt32, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
-    End Function
 
     ''' <summary>
     ''' Turns one trade record into a grid row string. It merges the trade with any existing row for

@@ -27,9 +27,6 @@ Partial Public Class frmListNetPosition_TradeWise
     Private mintCustodyQtyColumnNo, mintFutureValueColumnNo, mintValuePriceColumnNo, mintFuturePriceColumnNo, mintExchangeIdColumnNo As Int16
     Private mdblNetMTMPL As Double
 
-    <DllImport("user32.dll", EntryPoint:="SendMessageW")>
-    Private Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal wMsg As UInteger, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
-    End Function
 
 #End Region
 

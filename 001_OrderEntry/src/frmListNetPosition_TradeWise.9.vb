@@ -11,7 +11,6 @@ Partial Public Class frmListNetPosition_TradeWise
     Inherits cmpForm
     Implements IBaseForm
 
-    Private Declare Function SendMessage Lib "user32.dll" Alias "SendMessageW" (ByVal hWnd As IntPtr, ByVal msg As UInt32, ByVal wParam As Int32, ByVal lParam As Int32) As Int32
     Private 퀤퀐 As Boolean
     Private 퀤큸 As ArrayList
     Private 퀤퀔 As Thread

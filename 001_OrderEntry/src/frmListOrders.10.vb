@@ -34,14 +34,7 @@ Partial Public Class frmListOrders
     ''' below runs and the result is False.
     ''' </summary>
     Private arrStrFilterValue() As String
-    Private Declare Function SetFocus Lib "user32" (ByVal p0 As IntPtr) As IntPtr
     ''Added for Scrolling
-    <DllImport("user32.dll", EntryPoint:="SendMessageW")>
-    Private Shared Function SendMessage(ByVal p0 As IntPtr,
-                                        ByVal p1 As UInt32,
-                                        ByVal p2 As Int32,
-                                        ByVal p3 As Int32) As Int32
-    End Function
     ''' <summary>
     ''' PrevFilter 1 without own filter, 2 with own filter, and any other PrevFilter value all
     ''' reopen the book through OpenOrderBook with default arguments. The two remaining pairings

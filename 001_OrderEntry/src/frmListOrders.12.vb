@@ -69,9 +69,6 @@ Partial Public Class frmListOrders
 
     Private Declare Function SetFocusApi Lib "user32" Alias "SetFocus" (ByVal hwnd As IntPtr) As IntPtr
 
-    <DllImport("user32.dll", EntryPoint:="SendMessageW")>
-    Private Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal Msg As UInteger, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
-    End Function
 
 #End Region
 

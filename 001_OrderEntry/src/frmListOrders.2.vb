@@ -26,11 +26,7 @@ Partial Public Class frmListOrders
     ''' </summary>
     Private Shared decTotalNetTurnover As Decimal
 
-    Private Declare Function SetFocus Lib "user32" (ByVal hwnd As IntPtr) As IntPtr
 
-    <DllImport("user32.dll", EntryPoint:="SendMessageW")>
-    Private Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal wMsg As UInteger, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
-    End Function
 
     ''' <summary>
     ''' Builds the shared map from column name to field position in a trade record once per process;

@@ -22,11 +22,7 @@ Partial Public Class frmListOrders
 
 #Region "API Declarations"
 
-    Private Declare Function SetFocus Lib "user32" (ByVal hWnd As IntPtr) As IntPtr
 
-    <DllImport("user32.dll", EntryPoint:="SendMessageW")>
-    Private Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal wMsg As UInteger, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
-    End Function
 
 #End Region 'API Declarations
 

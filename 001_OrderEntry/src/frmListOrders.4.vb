@@ -12,12 +12,8 @@ Partial Public Class frmListOrders
     Implements IBaseForm
 
 
-    Private Declare Function SetFocus Lib "user32" Alias "SetFocus" (ByVal hWnd As IntPtr) As IntPtr
 
 
-    <DllImport("user32.dll", EntryPoint:="SendMessageW")>
-    Private Shared Function SendMessage(ByVal hWnd As System.IntPtr, ByVal wMsg As UInt32, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
-    End Function
 
 
     ''' <summary>

@@ -25,13 +25,7 @@ Partial Public Class frmListOrders
     Private intRemQty As Short
     Private intValue As Short
 
-    <DllImport("user32", CharSet:=CharSet.Ansi, SetLastError:=True, ExactSpelling:=True)>
-    Private Shared Function SetFocus(ByVal hWnd As IntPtr) As IntPtr
-    End Function
 
-    <DllImport("user32.dll", EntryPoint:="SendMessageW")>
-    Private Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal msg As UInteger, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
-    End Function
 
     ''' <summary>
     ''' These running totals are Shared, so every open instance of this form adds to and reads the

@@ -43,11 +43,7 @@ Partial Public Class frmListOrders
     Dim mStrTransNo As String
     Dim mStrTradeSource As String
 
-    Private Declare Ansi Function SetFocus Lib "user32" (ByVal hWnd As IntPtr) As IntPtr
 
-    <DllImport("user32.dll", EntryPoint:="SendMessageW")>
-    Private Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal msg As UInteger, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
-    End Function
 
 #Region "Public Cancel All Orders Method Common"
 

@@ -68,7 +68,6 @@ Partial Public Class frmListOrders
 
     Private call_transactionType As String
 
-    Private Declare Function SetFocus Lib "user32" (ByVal hwnd As IntPtr) As IntPtr
 
     <DllImport("user32.dll", EntryPoint:="SendMessageW")>
     Private Shared Function SendMessageW(ByVal hWnd As IntPtr, ByVal wMsg As UInteger, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
@@ -76,28 +75,9 @@ Partial Public Class frmListOrders
 
     Private _isOwnFiltered As Boolean
 
-    ''' <summary>
-    ''' When set, Populate adds the own-order flag in slot 25 and shows the own-filter caption.
-    ''' </summary>
-    Public Property IsOwnFiltered As Boolean
-        Get
-            Return _isOwnFiltered
-        End Get
-        Set(value As Boolean)
-            _isOwnFiltered = value
-        End Set
-    End Property
 
     Private _prevFilter As Long
 
-    Public Property PrevFilter As Long
-        Get
-            Return _prevFilter
-        End Get
-        Set(value As Long)
-            _prevFilter = value
-        End Set
-    End Property
 
 
     ''' <summary>

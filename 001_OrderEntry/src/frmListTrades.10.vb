@@ -191,13 +191,6 @@ Partial Public Class frmListTrades
 #End Region
 
 #Region "--Win API Initialisations--"
-    ''' <summary>
-    ''' Both message parameters are Integer, so only messages whose wParam and lParam fit in 32 bits
-    ''' can go through this import.
-    ''' </summary>
-    <DllImport("user32.dll", EntryPoint:="SendMessageW")> _
-    Private Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal Msg As UInteger, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
-    End Function
 #End Region
 
 #Region " --Implemented Class Methods-- "

@@ -48,9 +48,6 @@ Partial Public Class frmListTrades
     Private p_intInstName As Short
     Private p_intTickSize As Short
 
-    <DllImport("user32.dll", EntryPoint:="SendMessageW")>
-    Private Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal Msg As UInteger, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
-    End Function
 
     Property IsOwnFiltered() As Boolean
         Get

@@ -49,9 +49,6 @@ Partial Public Class frmListTrades
 
 #Region "Totals"
 
-    <DllImport("user32.dll", EntryPoint:="SendMessageW")>
-    Private Shared Function SendMessage(ByVal p0 As IntPtr, ByVal p1 As UInteger, ByVal p2 As Integer, ByVal p3 As Integer) As Integer
-    End Function
 
     ''' <summary>
     ''' Handles a contract response in one of two forms: a raw message string when responseRec is

@@ -40,14 +40,7 @@ Partial Public Class frmListTrades
 
 #End Region
 
-    ''' <summary>
-    ''' Used to marshal SetTotalBuySellQty onto the list's thread.
-    ''' </summary>
-    Private Delegate Sub del_SetTotalBuySellQty()
 
-    <DllImport("user32.dll", EntryPoint:="SendMessageW")>
-    Private Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal msg As UInteger, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
-    End Function
 
     ''' <summary>
     ''' strSenderCompIDs must have at least 21 slots. Any exception, including a short array,

@@ -13,9 +13,6 @@ Partial Public Class frmListTrades
     Private mBlnDockProperly As Boolean
 
 #End Region
-    <System.Runtime.InteropServices.DllImport("user32.dll", EntryPoint:="SendMessageW")> _
-    Private Shared Function SendMessage(ByVal p0 As IntPtr, ByVal p1 As UInteger, ByVal p2 As Int32, ByVal p3 As Int32) As Int32
-    End Function
 
 #Region "EVENT HANDLING"
 
@@ -126,74 +123,6 @@ Partial Public Class frmListTrades
         Me.frmListTrades_KeyDown(Nothing, New KeyEventArgs(Keys.Escape))
     End Sub
 
-    Private Sub frmListTrades_Activated(ByVal sender As Object, ByVal e As System.EventArgs)
-        manualTogglingFindKey = False
-        Dim blnShowAll As Boolean = True
-        Dim strTradeStatusChange As String
-        Dim Tr As RecordSplitter.RecordHelper
-        Dim arrFields(4) As String
-        Dim arrData(4) As String
-        ' The window title decides the delivery flag. A title that matches FROM_CURRENT_NOTEPAD,
-        ' ignoring case and spaces, sends "False"; any other title sends "True".
-        If CStr(sender.Text).Trim.ToUpper = ClsConstants.FROM_CURRENT_NOTEPAD.Trim.ToUpper Then
-            blnShowAll = True
-        Else
-            blnShowAll = False
-        End If
-        Dim i As Integer
-        Dim sbTradeNo As System.Text.StringBuilder
-        Dim numSelected As Integer
-        Dim lstSelectedTrades As System.Collections.IList
-
-        ' In checkbox mode the checked rows are sent, not the highlighted ones.
-        If objLVwTradeList.CheckBoxes Then
-            numSelected = objLVwTradeList.CheckedItems.Count
-            lstSelectedTrades = objLVwTradeList.CheckedItems
-        Else
-            numSelected = objLVwTradeList.SelectedItems.Count
-            lstSelectedTrades = objLVwTradeList.SelectedItems
-        End If
-        Try
-            ' Exit Sub inside the Try still runs the Finally, so ToggleEvents(True) is also called
-            ' here although events were never switched off.
-            If numSelected = 0 Then
-                frmMain.ShowMessageBox(Me, ClsConstants.NO_TRADE_SELECTED, frmMain.g_enumMessageBoxTypes, Me.Text, MessageBoxIcon.Information)
-                Exit Sub
-            End If
-            sbTradeNo = New System.Text.StringBuilder
-            ' List events stay off while the request is built and sent. The Finally switches them
-            ' back on even when sending fails.
-            ToggleEvents(False)
-            For i = 0 To lstSelectedTrades.Count - 1
-                sbTradeNo.Append(lstSelectedTrades(i).SubItems(0).Text.Trim)
-                sbTradeNo.Append(",")
-            Next
-            ' Removes the trailing comma, so two selected trades "101," and "102," become
-            ' "101,102". There is always at least one entry here because the empty case exits
-            ' earlier.
-            sbTradeNo.Remove(sbTradeNo.Length - 1, 1)
-            arrFields(0) = TradeBean.f_Id
-            arrData(0) = sbTradeNo.ToString
-            arrFields(1) = TradeBean.TRADETODELIVERY
-            If blnShowAll Then
-                arrData(1) = "False"
-            Else
-                arrData(1) = "True"
-            End If
-            strTradeStatusChange = frmMain.SendFixedFields(TradeBean.URL_CHANGE_TRADE_FOR_DELIVERY, arrFields, arrData, False, Nothing, False, "")
-            Tr = New RecordSplitter.RecordHelper(strTradeStatusChange)
-            ' A positive number in field (0,0) of the server reply means field (0,1) holds a
-            ' message to show. A non-numeric field makes CInt throw, which the Catch below only
-            ' logs.
-            If CInt(Tr.getField(0, 0)) > 0 Then
-                frmMain.ShowMessageBox(Me, Tr.getField(0, 1), frmMain.g_enumMessageBoxTypes, Me.Text, MessageBoxIcon.Warning)
-            End If
-        Catch err As Exception
-            Logger.WriteLog("Error in  sending trade for delivery" & err.Message)
-        Finally
-            ToggleEvents(True)
-        End Try
-    End Sub
 
     Private Sub frmListTrades_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         ' The list removal, the filter reset and the focus change all happen under one lock on the

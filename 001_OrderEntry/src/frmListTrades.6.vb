@@ -12,7 +12,6 @@ Partial Public Class frmListTrades
     Inherits cmpForm
     Implements IBaseForm
 
-    Private Declare Function SendMessage Lib "user32.dll" Alias "SendMessageW" (ByVal hWnd As IntPtr, ByVal wMsg As UInteger, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
 
 #Region "Private Members"
 

@@ -28,27 +28,9 @@ Partial Public Class frmMDI
 
 
 #Region "For Checking Signing The PFX certificate"
-    ''' <summary>
-    ''' SetLastError lets Marshal.GetLastWin32Error report the failure after a False result.
-    ''' </summary>
-    <DllImport("kernel32.dll", SetLastError:=True)>
-    Private Shared Function SetDefaultDllDirectories(directoryFlags As UInteger) As Boolean
-    End Function
 
-    ''' <summary>
-    ''' WinVerifyTrust returns 0 when the signature verifies. Any other value is an error code, not
-    ''' a Boolean.
-    ''' </summary>
-    <DllImport("wintrust.dll", SetLastError:=True, CharSet:=CharSet.Unicode)>
-    Private Shared Function WinVerifyTrust(hWnd As IntPtr, ByRef actionId As Guid, ByRef trustData As WinTrustData) As Integer
-    End Function
 
-    ''' <summary>
-    ''' Passing -1 for both sizes asks Windows to trim the process working set.
-    ''' </summary>
-    Private Declare Function SetProcessWorkingSetSize Lib "kernel32.dll" (hProcess As IntPtr, dwMinimumWorkingSetSize As Integer, dwMaximumWorkingSetSize As Integer) As Integer
 
-    Private Declare Function SetFocus Lib "user32" (hWnd As IntPtr) As IntPtr
 #End Region
 
 #Region " Trading Activity "

@@ -14,17 +14,9 @@ Partial Public Class frmMDI
     Public mblnOpenTradeBookLock As Boolean
 #End Region
 
-    <DllImport("kernel32.dll", EntryPoint:="SetDefaultDllDirectories", SetLastError:=True)>
-    Private Shared Function SetDefaultDllDirectories(ByVal directoryFlags As UInteger) As Boolean
-    End Function
 
-    <DllImport("wintrust.dll", EntryPoint:="WinVerifyTrust", CharSet:=CharSet.Unicode, SetLastError:=True)>
-    Private Shared Function WinVerifyTrust(ByVal hWnd As IntPtr, ByRef pgActionID As Guid, ByRef pWVTData As WINTRUST_DATA) As Integer
-    End Function
 
-    Private Declare Function SetProcessWorkingSetSize Lib "kernel32.dll" (ByVal hProcess As IntPtr, ByVal dwMinimumWorkingSetSize As Integer, ByVal dwMaximumWorkingSetSize As Integer) As Integer
 
-    Private Declare Function SetFocus Lib "user32" (ByVal hWnd As IntPtr) As IntPtr
 
 #Region " Menu Event Functions "
     ''Open TradeBook

@@ -31,17 +31,12 @@ Partial Public Class frmMDI
     Dim lstrnews As String
     Private mobjOptionChain As CommonFrontEnd.View.Option_Chain.OptionChain
 
-    <DllImport("kernel32.dll", EntryPoint:="SetDefaultDllDirectories", SetLastError:=True)>
-    Private Shared Function SetDefaultDllDirectories(ByVal directoryFlags As UInteger) As Boolean
-    End Function
 
     <DllImport("wintrust.dll", EntryPoint:="WinVerifyTrust", CharSet:=CharSet.Unicode, SetLastError:=True)>
     Private Shared Function WinVerifyTrust(ByVal hwnd As IntPtr, ByRef pgActionID As Guid, ByRef pWVTData As WINTRUST_DATA) As Integer
     End Function
 
-    Private Declare Function SetProcessWorkingSetSize Lib "kernel32.dll" (ByVal hProcess As IntPtr, ByVal dwMinimumWorkingSetSize As Integer, ByVal dwMaximumWorkingSetSize As Integer) As Integer
 
-    Private Declare Function SetFocus Lib "user32" (ByVal hwnd As IntPtr) As IntPtr
 
     ''' <summary>
     ''' Sends one depth message to every open depth or option-chain view whose scrip matches. The

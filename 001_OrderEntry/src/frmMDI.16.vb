@@ -497,26 +497,6 @@ Partial Public Class frmMDI
         frm.OpenReport()
     End Sub
 
-    Private Sub OpenPortfolio(ByVal e As System.Windows.Forms.KeyEventArgs)
-        Dim frm As frmReportPortFolio
-        If gblnOpenReportsInTabs = False Then
-            If IsFormAlreadyOpen(GetType(frmReportPortFolio), True, False, False) Then
-                Exit Sub
-            Else
-                frm = New frmReportPortFolio()
-                frm.MdiParent = Me
-
-                frm.IS_OpenInTab = True
-            End If
-        Else
-            frm = New frmReportPortFolio
-        End If
-        If frm.IsDisposed = False Then
-            frm.Show()
-        End If
-
-        frm.OpenReport()
-    End Sub
 
     Private Sub OpenPayOut(ByVal e As System.Windows.Forms.KeyEventArgs)
         Dim frm As frmReportPayOut

@@ -20,17 +20,9 @@ Partial Public Class frmMDI
     Inherits System.Windows.Forms.Form
     Implements IBaseForm
 
-    <DllImport("kernel32.dll", EntryPoint:="SetDefaultDllDirectories", SetLastError:=True)>
-    Private Shared Function SetDefaultDllDirectories(ByVal directoryFlags As UInteger) As Boolean
-    End Function
 
-    <DllImport("wintrust.dll", EntryPoint:="WinVerifyTrust", CharSet:=CharSet.Unicode, SetLastError:=True)>
-    Private Shared Function WinVerifyTrust(ByVal hwnd As IntPtr, ByRef pgActionID As Guid, ByRef pWVTData As WinTrustData) As Integer
-    End Function
 
-    Private Declare Function SetProcessWorkingSetSize Lib "kernel32.dll" (ByVal hProcess As IntPtr, ByVal dwMinimumWorkingSetSize As Integer, ByVal dwMaximumWorkingSetSize As Integer) As Integer
 
-    Private Declare Function SetFocus Lib "user32" (ByVal hwnd As IntPtr) As IntPtr
 
     Public Function CopyDataBases(ByVal pstrDataBaseName As String, ByVal pstrDBFileName As String, ByRef pobjConnection As Data.SqlClient.SqlConnection, ByVal pblnIncreasedDatabaseSize As Boolean, Optional pintUserID As Integer = -1, Optional ByVal pblnCopyIFExisting As Boolean = True) As Boolean
         Dim blnExists As Boolean

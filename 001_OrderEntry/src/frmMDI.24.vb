@@ -20,17 +20,9 @@ Partial Public Class frmMDI
     Private pidDefaultSPReport As Integer
     Private blnIsLogin As Boolean
 
-    <DllImport("kernel32.dll", EntryPoint:="SetDefaultDllDirectories", SetLastError:=True)>
-    Private Shared Function SetDefaultDllDirectories(ByVal directoryFlags As UInteger) As Boolean
-    End Function
 
-    <DllImport("wintrust.dll", EntryPoint:="WinVerifyTrust", CharSet:=CharSet.Unicode, SetLastError:=True)>
-    Private Shared Function WinVerifyTrust(ByVal hwnd As IntPtr, ByRef pgActionID As Guid, ByRef pWVTData As WinTrustData) As Integer
-    End Function
 
-    Private Declare Function SetProcessWorkingSetSize Lib "kernel32.dll" (ByVal hProcess As IntPtr, ByVal dwMinimumWorkingSetSize As Integer, ByVal dwMaximumWorkingSetSize As Integer) As Integer
 
-    Private Declare Function SetFocus Lib "user32" (ByVal hwnd As IntPtr) As IntPtr
 
     ''' <summary>
     ''' Handles the key bindings for the Short Cuts of the Corporate Info

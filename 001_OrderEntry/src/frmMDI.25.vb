@@ -18,14 +18,9 @@ Partial Public Class frmMDI
     Private updatecancel As Boolean
     Private frmstarmfObj As frmStarMF
 
-    <DllImport("kernel32.dll", SetLastError:=True)>
-    Private Shared Function SetDefaultDllDirectories(ByVal directoryFlags As UInteger) As Boolean
-    End Function
     <DllImport("wintrust.dll", CharSet:=CharSet.Unicode, SetLastError:=True)>
     Private Shared Function WinVerifyTrust(ByVal hwnd As IntPtr, ByRef ActionID As Guid, ByRef ActionData As WinTrustFileInfo) As Integer
     End Function
-    Private Declare Function SetProcessWorkingSetSize Lib "kernel32.dll" (ByVal process As IntPtr, ByVal minimumWorkingSetSize As Integer, ByVal maximumWorkingSetSize As Integer) As Integer
-    Private Declare Function SetFocus Lib "user32" (ByVal hWnd As IntPtr) As IntPtr
 
     Private Structure MessageData
         Public UID As IBaseForm

@@ -24,6 +24,7 @@ Partial Public Class frmMDI
     Private Shared NetPositionSetDelegate As NetPositionSetDelegatedMessage
 
     Private Shared cDelegate As cDelegatedMessage
+    Private Delegate Sub cDelegatedMessage(ByVal pobjRecordHelper As RecordSplitter.RecordHelper)
 
     Private WithEvents ctlTicker As Ticker.Ticker
 
@@ -36,15 +37,6 @@ Partial Public Class frmMDI
 
 #End Region
 #Region "Methods"
-    ''' <summary>
-    ''' This function is used to set default dll directories of our application.
-    ''' Ref :Fortify issue :="DLL Search Order Vulnerability"
-    ''' </summary>
-    ''' <param name="flag"></param>
-    ''' <returns></returns>
-    <DllImport("kernel32.dll", EntryPoint:="SetDefaultDllDirectories", SetLastError:=True)>
-    Private Shared Function SetDefaultDllDirectories(ByVal flag As UInteger) As Boolean
-    End Function
 
     ''' <summary>
     ''' SetLastError keeps the Win32 error code so that Marshal.GetLastWin32Error can read it after
@@ -54,9 +46,7 @@ Partial Public Class frmMDI
     Private Shared Function WinVerifyTrust(ByVal hwnd As IntPtr, ByRef pgActionID As Guid, ByRef pWVTData As WinTrustData) As Integer
     End Function
 
-    Private Declare Function SetProcessWorkingSetSize Lib "kernel32.dll" (ByVal hProcess As IntPtr, ByVal dwMinimumWorkingSetSize As Integer, ByVal dwMaximumWorkingSetSize As Integer) As Integer
 
-    Private Declare Function SetFocus Lib "user32" (ByVal hwnd As IntPtr) As IntPtr
 
     Private Shared Sub GetRefreshData(ByVal Request As String, Optional ByVal _insCode As String = "", Optional ByVal _stkKey As String = "", Optional ByVal StockThenGreek As String = "", Optional ByVal ForOption As String = "", Optional ByVal producttype As String = "", Optional ByVal expirydate As String = "", Optional ByVal option_type As String = "", Optional RecHelper As RecordSplitter.RecordHelper = Nothing, Optional ByVal sendAcr As String = "")
         ' When refresh is disabled, the request is dropped. A failure inside the masters form is

@@ -1,4 +1,5 @@
 Imports System.Text
+Imports GUI
 Imports BFCWFSharedProcedures
 Imports BFCWFSharedVariables
 Imports BroadcastHelper

@@ -48,7 +48,6 @@ Partial Public Class frmMultiLegMW
     Private Shared mTimerRefreshData As System.Timers.Timer
     Private Shared mTimerScrollToTop As System.Timers.Timer
 
-    Public Property NoOfLegs As Integer
 
 #End Region
 

@@ -518,7 +518,7 @@ Partial Public Class frmMultiLegMW
     ''' This handles both Closing and KeyDown, so the token list is sent on every key press as well
     ''' as when the window closes. Windows without a view and temporary market watches send nothing.
     ''' </summary>
-    Private Sub ChangeMaxLegs(Optional ByVal legcount As Boolean = True) Handles Me.Closing, Me.KeyDown
+    Private Sub ChangeMaxLegs(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Closing, Me.KeyDown
         If mainWindow Is Nothing OrElse IsTemporaryMarketWatch Then
             Exit Sub
         End If

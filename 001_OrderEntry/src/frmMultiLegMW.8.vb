@@ -35,9 +35,7 @@ Partial Public Class frmMultiLegMW
 
 #Region "Form Related Properties"
 
-    Public Property IsTemporaryMarketWatch As Boolean
 
-    Public Property ISFixedMW As Boolean
 
 #End Region
 

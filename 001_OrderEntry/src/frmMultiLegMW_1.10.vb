@@ -31,7 +31,6 @@ Partial Public Class frmMultiLegMW_1
     Private mMw As TemporaryMW
     Private SearchScriptsArgs As Search.SearchEventArgs
     Private SearchScrips As ScriptCollection
-    Public Shared Property SHOW_HEADER As Boolean
 #End Region
 
     Private Function Paint(Optional ByVal e As Boolean = False) As Boolean

@@ -38,7 +38,6 @@ Partial Public Class frmMultiLegMW_1
 
     Private mobjller As ZALRORO.LocalMarketWatch.MarketWatchController
 
-    Public Shared Property SHOW_HEADER As Boolean
 
 #Region "Sending broadcast when Multileg MarketWatch is open"
 

@@ -33,7 +33,6 @@ Partial Public Class frmMultiLegMW_1
     Private mobjMarketWatchController As ZALRORO.LocalMarketWatch.MarketWatchController
     Private marketWatchTokensList As ZALRORO.LocalMarketWatch.MarketWatchTokensCollection
 
-    Public Property MarketWatchId As Long
 
     'TFS 3199 - code to handle AddScript in OptionChain view for each sibling to rebind scripts - cross MarketWatch handling
 

@@ -38,7 +38,6 @@ Partial Public Class frmMultilegOrderEntryPanel
 
     Dim strScripName1 As String
 
-    Private Declare Function SetFocus Lib "user32" (ByVal hwnd As IntPtr) As IntPtr
 #End Region
 
 #End Region

@@ -16,7 +16,6 @@ Partial Public Class frmOptionAid
     Dim mdblActualLastTradeValue As Double
     Dim mblnProcessCmdKey As Boolean
 
-    Private Declare Ansi Function SetFocus Lib "user32" (ByVal hWnd As IntPtr) As IntPtr
 
     Private Shared mstrOptionName As String
 

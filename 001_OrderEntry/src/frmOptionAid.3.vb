@@ -30,7 +30,6 @@ Partial Public Class frmOptionAid
     Dim isCallPut As Boolean
     Private pHistoricalPrice As Double
     Private pObj As ContractBase
-    Private Declare Function SetFocus Lib "user32" Alias "SetFocus" (ByVal p0 As IntPtr) As IntPtr
 
     Private Sub QuantoteSuggestion(ByVal e As ContractBase)
         Try

@@ -1,7 +1,6 @@
 Partial Class frmOptionAid
     Inherits GUI.cmpForm
 
-    Private Declare Function SetFocus Lib "user32" (ByVal hWnd As IntPtr) As IntPtr
 
 #Region "Events"
 

@@ -13,7 +13,6 @@ Partial Class frmOptionAid
     Friend WithEvents gpgFilterByUnderlier As GUI.cmpGroupBox
     Friend WithEvents rdbThisUnderlier As System.Windows.Forms.RadioButton
     Friend WithEvents rdbNotThisUnderlier As System.Windows.Forms.RadioButton
-    Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents lblPctOfDailyLosing As GUI.cmpLabel
     Friend WithEvents lblSpecificExchange As System.Windows.Forms.Label
     Friend WithEvents lblSpecificLocalAsset As GUI.cmpLabel
@@ -22,7 +21,6 @@ Partial Class frmOptionAid
     Friend WithEvents rdbHigherThan As System.Windows.Forms.RadioButton
     Private WithEvents Chart3 As System.Windows.Forms.DataVisualization.Charting.Chart
     Private WithEvents Chart2 As System.Windows.Forms.DataVisualization.Charting.Chart
-    Private WithEvents Chart1 As System.Windows.Forms.DataVisualization.Charting.Chart
     Private WithEvents Chart4 As System.Windows.Forms.DataVisualization.Charting.Chart
     Friend WithEvents TabPage4 As GUI.cmpTabPage
     Friend WithEvents TableLayoutMiddle4 As System.Windows.Forms.TableLayoutPanel

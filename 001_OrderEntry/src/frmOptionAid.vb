@@ -90,7 +90,6 @@ Partial Public Class frmOptionAid
     Friend WithEvents lblDispPutBidAsk As GUI.cmpLabel
     Friend WithEvents btnCalulate As GUI.cmpButton
     Friend WithEvents llblDivident As System.Windows.Forms.LinkLabel
-    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents lblMarket As GUI.cmpLabel
     Friend WithEvents cboExchange As GUI.cmpCombobox
     Friend WithEvents cboMarket As GUI.cmpCombobox
@@ -211,7 +210,6 @@ Partial Public Class frmOptionAid
     ''' </summary>
     Friend WithEvents crtNormalDistribution As System.Windows.Forms.DataVisualization.Charting.Chart
     Friend WithEvents lblExchange As GUI.cmpLabel
-    Friend WithEvents ContractSelector1 As ContractSelector.ContractSelector
 
     ''' <summary>
     ''' Shared, so one value is held for every open instance of this form and outlives any single

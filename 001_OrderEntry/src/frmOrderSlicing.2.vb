@@ -40,7 +40,6 @@ Partial Public Class frmOrderSlicing
     Private blnPreferencesSaved As Boolean
     Private intOrderEntryState As Integer
 
-    Private Declare Function SetFocus Lib "user32" (ByVal hwnd As IntPtr) As IntPtr
 
     ''' <summary>
     ''' Saves every slice in list order and stops at the first failure. Slices saved before the

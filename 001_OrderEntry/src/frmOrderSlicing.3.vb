@@ -52,7 +52,6 @@ Partial Public Class frmOrderSlicing
     ''' </summary>
     Private plngRQTY As Long
 
-    Private Declare Function SetFocus Lib "user32" (ByVal p0 As System.IntPtr) As System.IntPtr
 
 #End Region
 

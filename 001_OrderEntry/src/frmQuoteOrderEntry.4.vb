@@ -33,7 +33,6 @@ Partial Public Class frmQuoteOrderEntry : Inherits cmpForm
     Private mobjStrategyDetails As ZALRORO.StrategyDetails
     Private mintCurrentStep As Int32
 
-    Private Declare Function SetFocus Lib "user32" (ByVal hWnd As IntPtr) As IntPtr
 #End Region
 
 #Region " Events + Delegates "

@@ -21,7 +21,6 @@ Partial Public Class frmQuoteOrderEntry
     Dim mintExchangeId As Integer
     Dim mintMarketId As Integer
     Dim mstrInstrumentName As String
-    Dim mstrStrikePrice As String
     Dim mlngToken As Long
     ''' <summary>
     ''' Holds the buy entry at index 0 and the sell entry at index 1.

@@ -52,7 +52,6 @@ Partial Public Class frmQuoteOrderEntry
 
 #Region "SetFocus WinAPI"
 
-    Private Declare Function SetFocus Lib "user32" (ByVal p0 As IntPtr) As IntPtr
 
 #End Region
 

@@ -83,13 +83,6 @@ Friend Module modMDI
     Public gobjfrmIndices As frmIndices
     Public gblnZALROROSelf As Boolean
     Public gblnZALROROAll As Boolean
-    Public gstrMyTitle As String
-    Public gfrmSwitchPopupWinColl As List(Of GUI.cmpForm)
-    ''' <summary>
-    ''' Open popup forms are keyed by form Name. This collection and the switch list must be created
-    ''' before the search form is shown.
-    ''' </summary>
-    Public gfrmPopupWinColl As Hashtable
 
 #End Region
 

@@ -17,8 +17,6 @@ Module modMDI
 
     Public gobjUtilityConnParameters As Utilities.UtilitiesHelper.UtilityConnParameters
     Public gobjUtilityLoginDetails As Utilities.UtilitiesHelper.UtilityLoginDetails
-    Public gobjUtilityEMS As Utilities.UtilitiesHelper.UtilityEMS
-    Public gobjUtilityScript As Utilities.UtilitiesHelper.UtilityScript
 
     Public gobjUserAlertController As UserAlertsController
     Public gobjfrmmultilegorderEntry As frmMultilegOrderEntryPanel
@@ -40,19 +38,11 @@ Module modMDI
     Public gobjTransactionConn As SqlConnection
 
     'Declare global variables for every screen
-    Public gfrmMDIMain As frmMDI
 
     Public gfrmMarketByPrice As frmMarketByPrice
     Public gfrmCombinedMarketByPrice As frmCombinedMBP
     Public gobjfrmQuoteStrategies As frmQuoteStrategies
-    ''' <summary>
-    ''' Keyed by form name, for example "frmListNetPosition". Values are read as cmpForm.
-    ''' </summary>
-    Public gfrmPopupWinColl As Hashtable 'stores pop-up form collections
-    Public gblnRefreshMTM As Boolean
-    Public gblnOnlineMTMPL As Boolean
 
-    Public gstrDefaultExchange As String
 
     ''' ----------------------------------------------------------------
     ''' <summary>

@@ -4,11 +4,6 @@ Imports Utilities.CustomHeaders
 Imports Utilities.Utility
 
 Module modMDI
-    ''' <summary>
-    ''' Every save reads the user id from here. SaveUserSettings returns False while this is
-    ''' Nothing, and the margin-fit saves throw.
-    ''' </summary>
-    Public gobjUtilityLoginDetails As Utilities.UtilitiesHelper.UtilityLoginDetails
     Public gblnAutoShowExchangeTime As Boolean
     Public gstrDefaultKeyMap As String
     Public gobjInteractiveMessageFont As String
@@ -34,88 +29,12 @@ Module modMDI
     Public gblnShowCancelAllInOrderBook As Boolean
     Public gblnUSEColorReports As Boolean
     Public gstrListViewColor As String
-    Public gfrmMDIMain As frmMDI
     ''' <summary>
     ''' The single connection used for every settings write in this module, for both general keys
     ''' and window positions.
     ''' </summary>
     Friend gobjSQLLiteUserScreenFieldsCon As Finisar.SQLite.SQLiteConnection
     Public gblnOpenInTab As Boolean
-    Public glbIsOrdBookOwnOnF3 As Boolean
-    Public glbIsTrdBookOwnOnF8 As Boolean
-    Public glbOrderQtyBlnkOnOpen As Boolean
-    Public glbSymDisableInOrdEntry As Boolean
-    Public glbDefProInAuction As Boolean
-    Public gblnResizeMainWindow As Boolean
-    Public gblnFloatingIndices As Boolean
-    Public gblnShowAdminOrderTradeMessages As Boolean '''''Added line for kickout administration in order
-    Public gintBSECOMMDecInMBPMW As Integer
-    Public gblnTimeInStatusStripDefault As Boolean
-    Public gstrTimeInStatusStripForeColor As String
-    Public gstrTimeInStatusStripBackColor As String
-    Public gstrRptAccountPrefix As String
-    Public glngScripSearchTimeDelayInMilliSeconds As Long
-    Public glngUserSearchTimeDelayInMilliSeconds As Long
-    Public gblnSearchByLoginId As Boolean
-    Public gblnSearchByFirstName As Boolean
-    Public gblnSearchByLastName As Boolean
-    Public gblnShowSingleLineBroadCast As Boolean
-    Public gblnSetSingleLineFontonly As Boolean
-    Public gblnShowExchangeMesages As Boolean
-    Public gblnAlwaysOpenAllInNetPos As Boolean
-    Public gblnRetainLastOrdDetailsOnSubmit As Boolean
-    Public gblnAlwaysOpenAllInOrdEntry As Boolean
-    Public gbln6LakhSeriesAlert As Boolean
-    Public gblnScripCode5LakhPrefix As Boolean
-    Public gblnOADefFocusNo As Boolean
-    Public gblnCloseOnSubmit As Boolean
-    Public gblnEnableDPRCheck As Boolean
-    Public gblnBeepOnReject As Boolean
-    Public gblnRowSelectionChangeOnAutoRefresh As Boolean
-    Public gblnDefaultOpenSearchPanelInBooks As Boolean
-    ''' <summary>
-    ''' gblnFitToColumn and gblnFitToHeaderData are written only by SaveMarginsSizeToFit, not by
-    ''' SaveUserSettings.
-    ''' </summary>
-    Public gblnFitToColumn As Boolean
-    Public gblnFitToHeaderData As Boolean
-    ''' <summary>
-    ''' gblnFitToColumnAll and gblnFitToHeaderDataAll are written only by SaveMarginsSizeToFitAll.
-    ''' </summary>
-    Public gblnFitToColumnAll As Boolean
-    Public gblnFitToHeaderDataAll As Boolean
-    Public gblnTruncatePolicyAvgPrc As Boolean
-    Public gintIntrestRate, gintDividentRate As Integer
-    Public glnAvgPrcDec As Integer
-    Public gbThousandSeparator As Boolean
-    Public gblnShowDownloadScriptsWarningOnLogin As Boolean
-    Public gblnFreezeOrderKeyBooks As Boolean
-    Public gblnFreezeTradeKeyBooks As Boolean
-    Public gblnFreezeNetPotnBooks As Boolean
-    Public gblnFreezeBooks As Boolean
-    Public gblnFocusMWfrmBks As Boolean
-    Public glngMaxUserCollCount As Long
-    Public gblnMultipleF6Allow As Boolean
-    Public gblnRefreshBooksOnBroadcast As Boolean
-    Public gblnRefreshMTM As Boolean
-    Public gblnOnlineMTMPL As Boolean
-    Public gblnDisplaySelectedContractInAdd As Boolean
-    Public gblnShowAdminPopUp As Boolean
-    Public gblnDisableConfirmationPopUp As Boolean
-    Public gblnBeepOnTrade As Boolean
-    Public gblnDownloadAllTradesOnQuery As Boolean
-    Public gblnBeepOnTrigger As Boolean
-    Public gblnBeepOnOrder As Boolean
-    Public gblnShowFastOrderEntryPanel As Boolean
-    Public gblnDoNotCloseMWonLock As Boolean
-    Public gblnOpenAllInLogin As Boolean
-    Public gstrArbitrageOrderPriceType As String
-    Public gstrArbitrageOrderVolumeType As String
-    ''' <summary>
-    ''' The three arbitrage values are strings and are stored through CStr, so a Nothing value does
-    ''' not stop the save.
-    ''' </summary>
-    Public gstrArbitrageOrderVolumeValue As String
 
     Public Function SaveUserSettings() As Boolean
         ' The body runs on a thread-pool thread, but .Result blocks the calling thread until it

@@ -1,3 +1,4 @@
+Imports GUI
 #Region "Imports"
 Imports System
 Imports System.Drawing
@@ -20,7 +21,6 @@ Imports GUI.SessionManager
 Imports Utilities
 #End Region
 
-Namespace GUI
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class frmNewMW
     Inherits cmpForm
@@ -206,4 +206,3 @@ Partial Public Class frmNewMW
 #End Region
 
 End Class
-End Namespace

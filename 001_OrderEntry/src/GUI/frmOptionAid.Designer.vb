@@ -1,4 +1,4 @@
-Namespace GUI
+Imports GUI
 Partial Class frmOptionAid
     Inherits GUI.cmpForm
 
@@ -60,4 +60,3 @@ Partial Class frmOptionAid
 #End Region
 
 End Class
-End Namespace

@@ -1,7 +1,7 @@
+Imports GUI
 Imports InterfaceLC.Connection
 Imports InterfaceLC.FieldUtils
 
-Namespace GUI
 Partial Public Class frmOptionAid
     Inherits cmpForm
 
@@ -76,4 +76,3 @@ Partial Public Class frmOptionAid
     Friend WithEvents Label73 As cmpLabel
     Friend WithEvents ContractSelector1 As ContractSelector.ContractSelector
 End Class
-End Namespace

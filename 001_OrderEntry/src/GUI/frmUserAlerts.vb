@@ -1,3 +1,4 @@
+Imports GUI
 Imports GUI.clsCustomDataTypes
 Imports NSE.Constants
 Imports Utilities
@@ -6,7 +7,6 @@ Imports NSE.Constants.BcastTransCode
 Imports System.ComponentModel
 Imports System.Resources
 
-Namespace GUI
 Partial Public Class frmUserAlerts
     Inherits cmpForm
 
@@ -162,4 +162,3 @@ Partial Public Class frmUserAlerts
     End Sub
 
 End Class
-End Namespace

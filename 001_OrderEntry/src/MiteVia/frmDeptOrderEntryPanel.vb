@@ -1,9 +1,9 @@
+Imports GUI
 Imports Utilities
 Imports System.Runtime.InteropServices
 Imports System.Web
 Imports HTTPRequestHelper
 
-Namespace MiteVia
 Partial Public Class frmDeptOrderEntryPanel
     Inherits GUI.cmpForm
 
@@ -15,17 +15,9 @@ Partial Public Class frmDeptOrderEntryPanel
     Friend WithEvents cmppnlShareHoldingQty As GUI.cmpPanel
     Friend WithEvents chkShortSell As GUI.cmpCheckbox
     Friend WithEvents cmppnlShortSell As GUI.cmpPanel
-    Friend WithEvents txtPrice As TextBox
     Friend WithEvents cmppnlPrice As GUI.cmpPanel
     Friend WithEvents cmpcmbMktType As GUI.cmpCombobox
     Friend WithEvents cmplblMktType As GUI.cmpLabel
-
-#Region "Public Events and Properties"
-
-    Public Event OrderSent As OrderSentEventHandler
-    Public Event ForceFullOrderSent As ForceFullOrderSentEventHandler
-
-#End Region
 
 #Region "WinFrom Size And Location Specif Code"
 
@@ -484,4 +476,3 @@ Partial Public Class frmDeptOrderEntryPanel
     End Sub
 
 End Class
-End Namespace

@@ -1,3 +1,4 @@
+Imports GUI
 Imports MiteVia.Helpers.ConstantValues
 Imports Constants
 Imports Globals.GlobalVariables
@@ -6,7 +7,6 @@ Imports RecordSplitter
 Imports SocketConnection
 Imports Utilities.UtilitiesHelper
 
-Namespace MiteVia
 Partial Public Class frmMDI
     Inherits Form
 
@@ -645,4 +645,3 @@ Partial Public Class frmMDI
 #End Region
 
 End Class
-End Namespace

@@ -36,6 +36,23 @@ Partial Module modMain
 
 #End Region
 
+    ''' <summary>
+    ''' The window or feature that asks for a token's broadcast. A token stays subscribed while
+    ''' some other source still uses it.
+    ''' </summary>
+    Public Enum eTokenSource
+        INDEX_BAR
+        ALERTS
+        MARKET_BY_PRICE
+        NET_POSITION
+        NET_POSITION_TRADEWISE
+        MTM
+        QUOTE_STRATEGIES
+        ORDER_SLICING
+        MULTILEG_ORDER_ENTRY
+        LIMIT_CIRCUIT_PRICE
+    End Enum
+
     Public gfrmMDI As frmMDI
     Public gfrmMarketByPrice_Broadcast As frmMarketByPrice
     Public gfrmCombinedMBP As frmCombinedMBP

@@ -18,6 +18,7 @@ Partial Public Class BuySellCashControl
 
 #Region "Events"
     Private Shared Event IVRS_UserLoginIdChanged As IVRS_UserLoginIdChangedEventHandler
+    Private Delegate Sub IVRS_UserLoginIdChangedEventHandler(ByVal pstrUserLoginId As String)
     Public Shared Property IVRS_UserLoginId As String
         Get
             Return _txtIVRS_CNo
@@ -125,7 +126,6 @@ Partial Public Class BuySellCashControl
 
 #Region "Methods"
 
-    Private Declare Function SetFocus Lib "user32" (ByVal hWnd As IntPtr) As IntPtr
 
     Private Sub InitialiseExchanges()
 

@@ -11,7 +11,6 @@ Partial Public Class BuySellCashControl
     Private mObjOERDetails As CashOrderEntry
     Private mstrPaymentCode As String
     Private mTempApproverId As Long
-    Private Declare Ansi Function SetFocus Lib "user32" (ByVal hWnd As IntPtr) As IntPtr
 #End Region
     Private Sub UpdateCashFrontEndDetails()
         ' Cancellation is folded into modification before any field is copied, so everything after

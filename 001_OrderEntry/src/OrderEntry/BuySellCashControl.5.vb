@@ -31,7 +31,6 @@ Namespace OrderEntry
 
 #Region " Class functions"
 
-        Private Declare Function SetFocus Lib "user32" (ByVal p0 As IntPtr) As IntPtr
 
         Private Sub ResetControls()
             m_booComboChangeEventDisabled = False

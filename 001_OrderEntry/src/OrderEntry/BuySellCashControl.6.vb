@@ -24,11 +24,6 @@ Namespace OrderEntry
 
 #Region "API Declarations"
 
-        ''' <summary>
-        ''' Moves Win32 keyboard focus to a window handle, so MDI parents and children can be
-        ''' focused by handle.
-        ''' </summary>
-        Private Declare Function SetFocus Lib "user32" (ByVal hwnd As IntPtr) As IntPtr
 
 #End Region
 

@@ -15,7 +15,6 @@ Partial Public Class BuySellCashControl
     Private mblnControlHasFocus As Boolean
 #End Region
 
-    Private Declare Function SetFocus Lib "user32" (ByVal hWnd As IntPtr) As IntPtr
 
 #Region "Private Functions"
 

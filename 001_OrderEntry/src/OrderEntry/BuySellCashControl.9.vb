@@ -19,7 +19,6 @@ Partial Public Class BuySellCashControl
     ''' This is non-Nothing only while btnBuy is disabled after a validation.
     ''' </summary>
     Private objTimer As Timer
-    Private Declare Function SetFocus Lib "user32" (ByVal hWnd As IntPtr) As IntPtr
 #Region "Events"
     ''' <summary>
     ''' A portfolio is valid only when the id is positive and both the number and the client code

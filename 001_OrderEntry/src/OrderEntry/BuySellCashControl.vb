@@ -1,7 +1,6 @@
 Imports GUI
 Imports Utilities
 Imports MultiLegMW
-Imports OrderEntry.IBuySellControl
 Imports KeyMaps
 Imports System.Threading
 Imports System.Timers
@@ -57,6 +56,7 @@ Partial Public Class BuySellCashControl
     ''' event. A handler added here keeps its target alive until it is removed.
     ''' </summary>
     Public Shared Event PrintOrder As PrintOrderEventHandler
+    Public Delegate Sub PrintOrderEventHandler()
     Public Event SaveArbitrageOrder As SaveArbitrageOrderEventHandler
 
     Public mlbnIsSameMkt As Boolean

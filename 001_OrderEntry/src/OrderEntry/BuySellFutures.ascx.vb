@@ -29,10 +29,6 @@ Partial Public Class BuySellFuturesControl
 
     Private mDataLock As Object
 
-    ''' <summary>
-    ''' Win32 SetFocus; its return value, the previously focused handle, is ignored.
-    ''' </summary>
-    Private Declare Function SetFocus Lib "user32" (ByVal hWnd As IntPtr) As IntPtr
 
     Private Sub cboExchg_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Try

@@ -13,7 +13,6 @@ Partial Public Class BuySellFuturesControl
     Inherits BuySellControlBase
     Implements IBuySellControl
 
-    Private Declare Function SetFocus Lib "user32" (ByVal p0 As IntPtr) As IntPtr
 
 #Region "Declarations"
     Private m_objBL As Utilities.BusinessLogic

@@ -10,7 +10,6 @@ Partial Public Class BuySellFuturesControl
     Implements IBuySellControl
 
 #Region "DllImports"
-    Private Declare Function SetFocus Lib "user32" (ByVal hWnd As IntPtr) As IntPtr
 
 #End Region
 

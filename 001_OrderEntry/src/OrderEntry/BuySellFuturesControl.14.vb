@@ -21,7 +21,6 @@ Partial Public Class BuySellFuturesControl
 
 #End Region
 
-    Private Declare Function SetFocus Lib "user32" (ByVal p0 As IntPtr) As IntPtr
 
 #Region "Order value change methods"
 

@@ -248,11 +248,5 @@ Namespace OrderEntry
             Public ExchangeID As Int32
             Public Market As Integer
         End Structure
-        ''' <summary>
-        ''' Win32 SetFocus returns the handle of the window that had focus before, or IntPtr.Zero
-        ''' when the call fails.
-        ''' </summary>
-        Private Declare Function SetFocus Lib "user32" Alias "SetFocus" _
-        (ByVal p0 As IntPtr) As IntPtr
     End Class
 End Namespace

@@ -27,13 +27,6 @@ Partial Public Class BuySellFuturesControl
 
     Public Shared DEFAULT_EXCHANGE As String
 
-    ''' <summary>
-    ''' To setFocus in specified control
-    ''' </summary>
-    ''' <param name="p0"></param>
-    ''' <returns></returns>
-    ''' <remarks></remarks>
-    Private Declare Function SetFocus Lib "user32" Alias "SetFocus" (ByVal p0 As IntPtr) As IntPtr
 
     ''' <summary>
     ''' Runs in two modes: with lbnIsSameMkt False it rebuilds the exchange, labels and lock state;

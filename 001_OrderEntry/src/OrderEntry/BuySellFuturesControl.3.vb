@@ -17,12 +17,6 @@ Namespace OrderEntry
         ''' Participant code that the cancel-mode confirmation compares against.
         ''' </summary>
         Dim SubBrokerCode As String
-        ''' <summary>
-        ''' ExactSpelling binds to the entry point named exactly SetFocus without probing A or W
-        ''' suffixes. SetLastError keeps the Win32 error for Marshal.GetLastWin32Error.
-        ''' </summary>
-        <DllImport("user32", CharSet:=CharSet.Ansi, SetLastError:=True, ExactSpelling:=True)> Private Shared Function SetFocus(ByVal p0 As IntPtr) As IntPtr
-        End Function
 
 #Region "Assign Control values to Price diff order entry "
         ''' <summary>

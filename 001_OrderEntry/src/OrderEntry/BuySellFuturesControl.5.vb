@@ -47,7 +47,6 @@ Partial Public Class BuySellFuturesControl
 
     Private m_blnIsResetting As Boolean
 
-    Private Declare Function SetFocus Lib "user32" (ByVal hWnd As IntPtr) As IntPtr
 
 #End Region
 

@@ -11,12 +11,6 @@ Partial Public Class BuySellFuturesControl
 
 #Region "Declaration"
 
-    ''' <summary>
-    ''' Win32 SetFocus is used to return keyboard focus to a window handle after an order is placed.
-    ''' </summary>
-    <DllImport("user32", EntryPoint:="SetFocus", CharSet:=CharSet.Ansi, SetLastError:=True, ExactSpelling:=True)> _
-    Private Shared Function SetFocus(ByVal p0 As IntPtr) As IntPtr
-    End Function
 
     Private blnIsSaveSuccess As Boolean
     Private objBusinessLogic As Utilities.BusinessLogic

@@ -21,6 +21,7 @@ Partial Public Class BuySellFuturesControl
     ' Speculative users may change the product type for all derivative orders.
     Public Shared SpeculativeUser As Boolean
     Private Shared Event IVRS_UserLoginIdChanged As IVRS_UserLoginIdChangedEventHandler
+    Private Delegate Sub IVRS_UserLoginIdChangedEventHandler(ByVal pstrUserLoginId As String)
     Public Event ReturnOrderValues As ReturnOrderValuesEventHandler
 
     Public Event ForceFullOrderSent As ForceFullOrderSentEventHandler

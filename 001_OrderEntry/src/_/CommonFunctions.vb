@@ -11,16 +11,6 @@ Namespace 큕
 
 #Region "Public Functions"
 
-        ''' <summary>
-        ''' Win32 Beep: p0 is the tone frequency in hertz and p1 the duration in milliseconds. The
-        ''' call blocks until the tone ends.
-        ''' </summary>
-        Public Declare Auto Function 큕 Lib "kernel32.dll" Alias "Beep" (ByVal p0 As Integer, ByVal p1 As Integer) As Boolean
-        ''' <summary>
-        ''' Win32 SetFocus takes a window handle and returns the handle that had focus before, or
-        ''' zero on failure. It must be called on the thread that owns the window.
-        ''' </summary>
-        Private Declare Function 큕 Lib "user32" Alias "SetFocus" (ByVal p0 As IntPtr) As IntPtr
         Public 퀎퀋 As String
         Private 퀿큟 As String
         ''' <summary>

@@ -74,4 +74,14 @@ Namespace 큕
 
 
     End Enum
+    ''' <summary>
+    ''' Handler of the string messages that the helper classes of this namespace raise.
+    ''' </summary>
+    Friend Delegate Sub eq(ByVal e As String)
+
+    ''' <summary>
+    ''' Type of the two nested item slots that Globals keeps; nothing reads them.
+    ''' </summary>
+    Friend Class ej
+    End Class
 End Namespace

@@ -13,11 +13,6 @@ Imports a
 Namespace 큕
     Partial Module 퀭
 
-        ''' <summary>
-        ''' Win32 Beep: p0 is the frequency in hertz, p1 the duration in milliseconds.
-        ''' </summary>
-        Public Declare Auto Function 큕 Lib "kernel32.dll" Alias "Beep" (ByVal p0 As Integer, ByVal p1 As Integer) As Boolean
-        Private Declare Function 큕 Lib "user32" Alias "SetFocus" (ByVal p0 As System.IntPtr) As System.IntPtr
 
 
         '*** variables for MarketData broadcast socket communication with Other applcations ***

@@ -18,21 +18,7 @@ Partial Module 퀭
     Public 퀿큎 As SocketConnection.SocketHelper
     Public 퀿큆 As SocketConnection.SocketHelper
 
-    ''' <summary>
-    ''' Win32 Beep: frequency in hertz, duration in milliseconds.
-    ''' </summary>
-    <DllImport("kernel32.dll", EntryPoint:="Beep", CharSet:=CharSet.Auto, SetLastError:=True)> _
-    Public Function 큕(ByVal dwFreq As Integer, ByVal dwDuration As Integer) As Boolean
 
-    End Function
-
-    ''' <summary>
-    ''' Win32 SetFocus returns the handle that had focus before, or zero on failure.
-    ''' </summary>
-    <DllImport("user32", EntryPoint:="SetFocus", CharSet:=CharSet.Ansi, ExactSpelling:=True, SetLastError:=True)> _
-    Private Function 큕(ByVal hWnd As IntPtr) As IntPtr
-
-    End Function
 
     Public 쿾퀳 As String
     Public 퀚큇 As Boolean

@@ -32,13 +32,8 @@ Partial Module 퀭
     ''' </summary>
     Public 퀿큫 As Queue
 
-    ''' <summary>
-    ''' Win32 Beep: p0 is the frequency in hertz and p1 the duration in milliseconds.
-    ''' </summary>
-    Public Declare Auto Function 큕 Lib "kernel32.dll" Alias "Beep" (ByVal p0 As Integer, ByVal p1 As Integer) As Boolean
 
 
-    Private Declare Function 큕 Lib "user32" Alias "SetFocus" (ByVal p0 As System.IntPtr) As System.IntPtr
 
     Public 퀔퀨 As Hashtable
     Public 퀚큙 As Utilities.BusinessLogic

@@ -22,13 +22,6 @@ Partial Public Class frmMDI
     <System.Runtime.InteropServices.DllImport("kernel32.dll", EntryPoint:="SetDefaultDllDirectories", SetLastError:=True)>
     Private Shared Function SetDefaultDllDirectories(ByVal p0 As UInteger) As Boolean
     End Function
-    ''' <summary>
-    ''' Win32 call that checks a file's Authenticode signature. Zero means the trust check passed.
-    ''' </summary>
-    <System.Runtime.InteropServices.DllImport("wintrust.dll", EntryPoint:="WinVerifyTrust", CharSet:=System.Runtime.InteropServices.CharSet.Unicode, SetLastError:=True)>
-    Private Shared Function WinVerifyTrust(ByVal p0 As IntPtr, ByRef p1 As Guid, ByRef p2 As frmMDI.WINTRUST_DATA) As Integer
-    End Function
-    Private Declare Function SetProcessWorkingSetSize Lib "kernel32.dll" (ByVal p0 As IntPtr, ByVal p1 As Integer, ByVal p2 As Integer) As Integer
     Private Declare Function SetFocus Lib "user32" (ByVal p0 As IntPtr) As IntPtr
 
 #Region "Barcode EAN13 processing"
@@ -746,12 +739,13 @@ Partial Public Class frmMDI
         End If
     End Sub
 
-    Private Sub frmMDI_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
-        ' Delete is swallowed and every other key passes through.
+    Public Sub frmMDI_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
+        ' Delete is swallowed. Every other key goes to the key map, and is handled when it starts a
+        ' mapped function.
         If e.KeyCode = Keys.Delete Then
             e.Handled = True
         Else
-            e.Handled = False
+            e.Handled = CallKeyMappedFunction(e)
         End If
     End Sub
 

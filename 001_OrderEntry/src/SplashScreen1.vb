@@ -1,4 +1,4 @@
-Public NotInheritable Class SplashScreen1
+Public NotInheritable Class frmSplash
 
     ''' <summary>
     ''' Constructor

@@ -1,3 +1,4 @@
+Imports 큕
 Imports Infrastructure
 Imports OrderEntry
 

@@ -495,4 +495,20 @@ Public Partial Class frmFastOrderEntryPanel
     Friend WithEvents txtVolume As System.Windows.Forms.TextBox
     Friend WithEvents lblQuantity As System.Windows.Forms.Label
     Friend WithEvents pnlTriggerPrice As System.Windows.Forms.Panel
+    Friend WithEvents AllOrNoneCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents AmendOrderbutton As GUI.cmpButton
+    Friend WithEvents BackOffice1 As LoginBackOfficeIdControl.BackOffice
+    Friend WithEvents cboLimitsUpOrDowan As System.Windows.Forms.ComboBox
+    Friend WithEvents CheckVAT As System.Windows.Forms.CheckBox
+    Friend WithEvents chkBoxRemainQty As System.Windows.Forms.CheckBox
+    Friend WithEvents CMBDisclosedVolumePercent As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbFastOrdEntrydBackOffice As GUI.cmpButton
+    Friend WithEvents CmpPanel2 As System.Windows.Forms.Panel
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents lblLimit As System.Windows.Forms.Label
+    Friend WithEvents lblPortfolio As System.Windows.Forms.Label
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents pnlDiscloseQuantity As System.Windows.Forms.Panel
+    Friend WithEvents pnlLimit As System.Windows.Forms.Panel
+    Friend WithEvents PnlQuantityModify As System.Windows.Forms.Panel
 End Class

@@ -614,4 +614,35 @@ Partial Public Class frmListNetPosition
 
         End Set
     End Property
+    Friend WithEvents BottomPanel As GUI.cmpPanel
+    Friend WithEvents btnBuyQty As GUI.cmpButton
+    Friend WithEvents btnBuyValue As GUI.cmpButton
+    Friend WithEvents btnFilter As GUI.cmpLabel
+    Friend WithEvents btnNetQty As GUI.cmpButton
+    Friend WithEvents btnOptionChain As GUI.cmpButton
+    Friend WithEvents btnProduct As GUI.cmpButton
+    Friend WithEvents btnSL As GUI.cmpButton
+    Friend WithEvents btnSLM As GUI.cmpButton
+    Friend WithEvents chkBuy As System.Windows.Forms.CheckBox
+    Friend WithEvents chkNeutral As System.Windows.Forms.CheckBox
+    Friend WithEvents chkSell As System.Windows.Forms.CheckBox
+    Friend WithEvents cmbFilters As GUI.cmpCombobox
+    Friend WithEvents lblLTP As GUI.cmpLabel
+    Friend WithEvents LegendPanel As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents NetPositionList As InheritedList.InheritedVirtualListfast
+    Friend WithEvents NextSearchCount As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents panelContainer As GUI.cmpPanel
+    Friend WithEvents pBottomRight As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents SpaceBetweenNetPositionListCountAndSearch As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents SpaceBetweenNextSearchAndMessage As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents spActivateColorConfig As SearchControl.SearchControl
+    Friend WithEvents stBOId As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents stBOName As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents stData As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents stNetPositionListCount As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents tmrEnableButton As System.Windows.Forms.Timer
+    Friend WithEvents tmrOrderRefresh As System.Windows.Forms.Timer
+    Friend WithEvents TopControlPanel As GUI.cmpPanel
+    Friend WithEvents totalPanel As GUI.cmpPanel
+    Friend WithEvents tsLeftPad As System.Windows.Forms.ToolStripStatusLabel
 End Class

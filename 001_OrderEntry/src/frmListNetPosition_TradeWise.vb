@@ -576,4 +576,28 @@ Partial Public Class frmListNetPosition_TradeWise
     Private Sub btnRefresh_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         ListNetPositions(True, False, True, "", "", "", Nothing, "")
     End Sub
+    Friend WithEvents btnApply As GUI.cmpButton
+    Friend WithEvents btnClose As GUI.cmpButton
+    Friend WithEvents btnRefresh As GUI.cmpButton
+    Friend WithEvents cboTradeStatus As GUI.cmpCombobox
+    Friend WithEvents chkPANFilter As GUI.cmpCheckbox
+    Friend WithEvents hscrollLstNetPositions As GUI.cmpPanel
+    Friend WithEvents Label5 As GUI.cmpLabel
+    Friend WithEvents lblnetPositons As System.Windows.Forms.Label
+    Friend WithEvents lblScrips As System.Windows.Forms.Label
+    Friend WithEvents lstNetPosition As InheritedList.InheritedVirtualListfast
+    Friend WithEvents pnlLeft As GUI.cmpPanel
+    Friend WithEvents pnlMain As GUI.cmpPanel
+    Friend WithEvents pnlSelectionCrt As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents pnlSummary As GUI.cmpPanel
+    Friend WithEvents sbLoadingStatus As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents sbLoggedInUser As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents sbSettlement As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents sbSettlementNo As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents sbUserid As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents sbZeroSeparator As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents tsSettlementDate As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents tsSettlementNo As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents tsUserId As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents uc_SearchControl As SearchControl.SearchControl
 End Class

@@ -793,4 +793,43 @@ Partial Class frmListOrders
 
     End Sub
 
+    Friend WithEvents cmpaccntdetails As SearchControl.SearchControl
+    Friend WithEvents cmpbtndelete As GUI.cmpButton
+    Friend WithEvents cmpbtndown As GUI.cmpButton
+    Friend WithEvents cmpbtninsert As GUI.cmpButton
+    Friend WithEvents cmpbtnmakeentry As GUI.cmpButton
+    Friend WithEvents cmpbtnmodify As GUI.cmpButton
+    Friend WithEvents cmpbtnquicksearch As GUI.cmpButton
+    Friend WithEvents cmpbtnskiplogin As GUI.cmpButton
+    Friend WithEvents cmpbtnUp As GUI.cmpButton
+    Friend WithEvents cmplbl As GUI.cmpLabel
+    Friend WithEvents cmplbl2 As GUI.cmpLabel
+    Friend WithEvents cmplbl3 As GUI.cmpLabel
+    Friend WithEvents cmplblcombomarket As GUI.cmpCombobox
+    Friend WithEvents cmplblcombosubtype As GUI.cmpCombobox
+    Friend WithEvents cmplblcombotranstype As GUI.cmpLabel
+    Friend WithEvents cmplblfrmheader As System.Windows.Forms.Label
+    Friend WithEvents cmplbllblsugam As GUI.cmpLabel
+    Friend WithEvents cmplblquicksearch As GUI.cmpLabel
+    Friend WithEvents cmplblquicksearchline As System.Windows.Forms.Label
+    Friend WithEvents cmplbltextsugam As GUI.cmpTextbox
+    Friend WithEvents cmplblxchange As GUI.cmpCheckbox
+    Friend WithEvents cmplblxchangecombo As GUI.cmpCheckbox
+    Friend WithEvents cmppnlconnection As GUI.cmpPanel
+    Friend WithEvents cmppnllist As GUI.cmpPanel
+    Friend WithEvents cmppnllistfilter As GUI.cmpPanel
+    Friend WithEvents cmppnlquicksearch As GUI.cmpPanel
+    Friend WithEvents cmppnlquicksearchConntainer As GUI.cmpPanel
+    Friend WithEvents cmppnlquicksearchListContainer As GUI.cmpPanel
+    Friend WithEvents DateTimePicker1 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents dtpDateTo As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label7 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lblconnectionOrder As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lblLTPOrder As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lblPercentChange As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lblSymbolOrder As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents sptrsubdetail As System.Windows.Forms.Splitter
+    Friend WithEvents TableLayoutPanel2 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents vsvlistOrders As InheritedList.InheritedVirtualListfast
+    Friend WithEvents vsvlistOrdersCopy As InheritedList.InheritedVirtualListfast
 End Class

@@ -646,4 +646,39 @@ Partial Public Class frmListTrades
 
     End Sub
 
+    Friend WithEvents btnExecuteChange As cmpButton
+    Friend WithEvents dtpFromDateTime As DateTimePicker
+    Friend WithEvents lblExchange As cmpLabel
+    Friend WithEvents lstOrders As InheritedVirtualListfast
+    Friend WithEvents Panel2 As Panel
+    Friend WithEvents tsslBSCount As ToolStripStatusLabel
+    Friend WithEvents tsslLTPCount As ToolStripStatusLabel
+    Friend WithEvents tsslOffHoursCount As ToolStripStatusLabel
+    Friend WithEvents tsslOrderStatusCount As ToolStripStatusLabel
+    Friend WithEvents tsslPauseCount As ToolStripStatusLabel
+    Friend WithEvents tsslPLCount As ToolStripStatusLabel
+    Friend WithEvents tsslSearchCount As ToolStripStatusLabel
+    Friend WithEvents tsslSortCount As ToolStripStatusLabel
+    Friend WithEvents tsslTBCount As ToolStripStatusLabel
+    Friend WithEvents txtOrderId As cmpTextbox
+    Friend WithEvents btnGoToFirstPage As cmpButton
+    Friend WithEvents btnGoToLastPage As cmpButton
+    Friend WithEvents btnNextPage As cmpButton
+    Friend WithEvents btnPageSizeChangeTen As cmpButton
+    Friend WithEvents btnPageSizeDecreaseTen As cmpButton
+    Friend WithEvents btnPageSizeIncreaseTen As cmpButton
+    Friend WithEvents btnPrevPage As cmpButton
+    Friend WithEvents cmbExchange As cmpCombobox
+    Friend WithEvents dtpToDateTime As DateTimePicker
+    Friend WithEvents Label17 As cmpLabel
+    Friend WithEvents Label21 As cmpLabel
+    Friend WithEvents Label27 As cmpLabel
+    Friend WithEvents Label3 As Label
+    Friend WithEvents lblTitle As cmpLabel
+    Friend WithEvents MakeNewLeftPanel As cmpPanel
+    Friend WithEvents mLeftPnlCtrl As SearchControl.SearchControl
+    Friend WithEvents pnlTools As cmpPanel
+    Friend WithEvents pnlToolsTop As cmpPanel
+    Friend WithEvents TableLayoutPanel11 As TableLayoutPanel
+    Friend WithEvents TableLayoutPanel6 As TableLayoutPanel
 End Class

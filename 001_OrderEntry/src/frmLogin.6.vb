@@ -1,5 +1,6 @@
 #Region "ImportDirectives"
 
+Imports 큕
 Imports System.Collections
 Imports System.Configuration
 Imports System.IO
@@ -47,12 +48,12 @@ Imports MiteVia
 Partial Public Class frmLogin
 
     ''' <summary>
-    ''' Runs the whole sign-in from the Closing event in this order: settings, input checks,
+    ''' Runs the whole sign-in when the login button is clicked, in this order: settings, input checks,
     ''' connectivity, version check, credentials, login request, then the login response drives
     ''' windows, rights and feeds. Every early return must enable btnLogin again and restore the
     ''' cursor.
     ''' </summary>
-    Private Sub frmLogin_FormClosing(sender As Object, e As System.EventArgs) Handles Me.Closing
+    Private Sub frmLogin_FormClosing(sender As Object, e As System.EventArgs) Handles btnLogin.Click
         Dim objMDI As frmMDI
         Dim intEmsCount As Integer
         Try
@@ -375,7 +376,7 @@ Partial Public Class frmLogin
             ' other slots are still Nothing at this point.
             mstrParamValues(4) = StringTable.AppVersion
             mstrParamValues(15) = Globals.gstrMachineId
-            strVersionResponse = Globals.SendRequest(StringTable.UrlVersionCheck, mstrParamNames, mstrParamValues, False, Nothing, False, StringTable.EmptyText)
+            strVersionResponse = GetDataFromServer(StringTable.UrlVersionCheck, mstrParamNames, mstrParamValues, False, Nothing, False, StringTable.EmptyText)
             objVersionRecord = New RecordSplitter.RecordHelper(strVersionResponse)
             strVersionResponse = Nothing
 
@@ -486,8 +487,8 @@ Partial Public Class frmLogin
 
             ' Passwords are taken from mobjPassword and mobjTransactionPassword, not from the text
             ' boxes.
-            strPassword = Me.GetText(mobjPassword)
-            strTransactionPassword = Me.GetText(mobjTransactionPassword)
+            strPassword = Me.SecureStringConverter(mobjPassword)
+            strTransactionPassword = Me.SecureStringConverter(mobjTransactionPassword)
             Try
                 ' With encryption on, login id, password and transaction password are encrypted
                 ' one by one into slots 1-3. The login id is upper-cased first. Empty values stay
@@ -578,7 +579,7 @@ Partial Public Class frmLogin
                 Infrastructure.Logger.WriteLog(StringTable.LogDeviceInfoError & ex.StackTrace)
             End Try
 
-            strLoginResponse = Globals.SendRequest(StringTable.UrlLogin, mstrParamNames, mstrParamValues, False, Nothing, False, StringTable.EmptyText)
+            strLoginResponse = GetDataFromServer(StringTable.UrlLogin, mstrParamNames, mstrParamValues, False, Nothing, False, StringTable.EmptyText)
             objLoginRecord = New RecordSplitter.RecordHelper(strLoginResponse)
             strAuthResponse = StringTable.EmptyText
             strAuthMode = StringTable.EmptyText
@@ -623,7 +624,7 @@ Partial Public Class frmLogin
                 Globals.gthrProgress.Abort()
                 Globals.gthrProgress = Nothing
             End If
-            Globals.gthrProgress = New Thread(New ThreadStart(AddressOf UpdateProgress))
+            Globals.gthrProgress = New Thread(New ThreadStart(AddressOf RunLoginProgress))
             Globals.gthrProgress.Priority = ThreadPriority.Lowest
             Globals.gthrProgress.Name = StringTable.ProgressThreadName
             Globals.gthrProgress.Start()
@@ -836,10 +837,10 @@ Partial Public Class frmLogin
                     MyBase.Hide()
                     If objLoginRecord.getField(5, 0) = Constants.General.PasswordExpiryIntimation Then
                         blnLoginComplete = True
-                        Globals.ShowMessageBox(Me, objLoginRecord.getField(5, 1).ToString(), Globals.gstrAppTitle, Text, MessageBoxIcon.Asterisk)
+                        MessageBox_Show(Me, objLoginRecord.getField(5, 1).ToString(), Globals.gstrAppTitle, Text, MessageBoxIcon.Asterisk)
                     ElseIf objLoginRecord.getField(5, 0) = Constants.General.PasswordExpired Then
                         CType(MyBase.Owner, frmMDI).pnlProgress.Visible = False
-                        Globals.ShowMessageBox(Me, objLoginRecord.getField(5, 1).ToString(), Globals.gstrAppTitle, Text, MessageBoxIcon.Asterisk)
+                        MessageBox_Show(Me, objLoginRecord.getField(5, 1).ToString(), Globals.gstrAppTitle, Text, MessageBoxIcon.Asterisk)
                         ' For an expired password or first-time login, the password must be
                         ' changed. If the user declines, the method returns here.
                         If Not Me.ShowChangePassword(True) Then
@@ -849,7 +850,7 @@ Partial Public Class frmLogin
                         blnLoginComplete = True
                     ElseIf objLoginRecord.getField(5, 0) = Constants.General.FirstTimeLogIn Then
                         CType(MyBase.Owner, frmMDI).pnlProgress.Visible = False
-                        Globals.ShowMessageBox(Me, objLoginRecord.getField(5, 1).ToString(), Globals.gstrAppTitle, Text, MessageBoxIcon.Asterisk)
+                        MessageBox_Show(Me, objLoginRecord.getField(5, 1).ToString(), Globals.gstrAppTitle, Text, MessageBoxIcon.Asterisk)
                         If Not Me.ShowChangePassword(True) Then
                             blnLoginComplete = False
                             Exit Sub
@@ -1267,7 +1268,7 @@ Partial Public Class frmLogin
                                                           Else
                                                               strMessage = StringTable.CertMessagePrefix & strExchange & StringTable.SpaceText & strMarket & StringTable.SpaceText & strDays & StringTable.SpaceText & strStatus & StringTable.CertDaysSuffix
                                                           End If
-                                                          Globals.ShowMessageBox(Me, strMessage, StringTable.CertExpiryTitle, Text, MessageBoxIcon.Asterisk)
+                                                          MessageBox_Show(Me, strMessage, StringTable.CertExpiryTitle, Text, MessageBoxIcon.Asterisk)
                                                       End If
                                                   Next
                                               End If
@@ -1442,7 +1443,7 @@ Partial Public Class frmLogin
                         blnExchangeRights = True
                         ' The request goes out with the empty htRightsParams created earlier.
                         ' objVersionRecord is reused for the reply and cleared in Finally.
-                        strRightsResponse = Globals.SendRequestWithParams(StringTable.UrlExchangeRights, htRightsParams, False)
+                        strRightsResponse = GetDataFromServer(StringTable.UrlExchangeRights, htRightsParams, False)
                         objVersionRecord = New RecordSplitter.RecordHelper(strRightsResponse)
                         strRightsResponse = Nothing
                         Globals.galAllowedExchanges.Clear()
@@ -1533,7 +1534,7 @@ Partial Public Class frmLogin
 
                 ' The local summary dialog and the user-specific connections are set up only when
                 ' IsZALRORORequired says so for this user.
-                If Globals.IsZALRORORequired(Globals.gobjLoginDetails.UserId, Globals.gobjLoginDetails.UserBackOfficeId) Then
+                If FetchFromLocalDatabase(Globals.gobjLoginDetails.UserId, Globals.gobjLoginDetails.UserBackOfficeId) Then
                     Try
                         Dim frmSummary As New ZALRORO.frmZALROROSummary(Globals.gconTransaction, Globals.gconTransactionSummary, Globals.gblnZALROROEnabled, Globals.gdtServerDate, Globals.gobjLoginDetails.UserId, Application.StartupPath, Globals.gstrZALROROKey)
                         AddHandler frmSummary.ZALROROSelfChanged, AddressOf HandleZALROROFlag

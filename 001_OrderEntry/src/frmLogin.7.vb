@@ -1,3 +1,4 @@
+Imports 큕
 Imports System.Configuration
 Imports GUI
 Imports RecordSplitter
@@ -49,8 +50,8 @@ Partial Public Class frmLogin
             ' The body runs only when the key is missing from the exe config. Writing the key at
             ' the end makes later calls find it and skip this step.
             If ConfigurationManager.AppSettings(Resources.ResourceManagerMyStrings.FocusMWfrmBks) Is Nothing Then
-                UserSettings.OpenTable(m_connection, BoUser.UserId)
-                Call UserSettings.SetValueForKey(m_connection, BoUser.UserId, UserSettings.FocusMWfrmBks, Constants.General.FLAGTRUE)
+                UserSettings.OpenTable(m_connection, Globals.gobjLoginDetails.UserId)
+                Call UserSettings.SetValueForKey(m_connection, Globals.gobjLoginDetails.UserId, UserSettings.FocusMWfrmBks, Constants.General.FLAGTRUE)
                 If m_connection2 IsNot Nothing Then
                     IsFocusMWfrmBks = CBool(UserSettingsSQL.GetValueFromKey(m_connection2, UserSettingsSQL.FocusMWfrmBks, CStr(True)))
                 End If
@@ -80,7 +81,7 @@ Partial Public Class frmLogin
         ' in ShowChangePwd and Link_Restart_Click set it before logging out, so their close is not
         ' cancelled.
         If Not IsLoginClosed Then
-            If BoUser.LoginDone = False Then
+            If Globals.gobjLoginDetails.LoginDone = False Then
                 e.Cancel = True
                 Exit Sub
             End If
@@ -332,12 +333,12 @@ Partial Public Class frmLogin
         If resDlgResult = Windows.Forms.DialogResult.Abort Then
             Me.Invalidate()
 
-            BoUser = Nothing
+            Globals.gobjLoginDetails = Nothing
             ' Set before LogOut so the Closing handler lets the form close.
             IsLoginClosed = True
 
             'if user logged out from program at change pass dialog.
-            BoRequest.LogOut(1, "", False)
+            Globals.gobjMDI.LogOut(1, "", False)
             Return False
         Else
             CType(MyBase.Owner, frmMDI).pnlMainView.Visible = True
@@ -466,7 +467,7 @@ Partial Public Class frmLogin
         ' Same order as in ShowChangePwd: the flag must be set before LogOut, or the Closing
         ' handler cancels the close.
         IsLoginClosed = True
-        BoRequest.LogOut(1, "", False)
+        Globals.gobjMDI.LogOut(1, "", False)
     End Sub
 
     ''' <summary>

@@ -43,15 +43,15 @@ Partial Public Class frmLogin
     Friend WithEvents lblDeclaration As GUI.cmpLabel
     Friend WithEvents lblPowered As GUI.cmpLabel
     Friend WithEvents pnlTransactionPassword As System.Windows.Forms.Panel
-    Friend WithEvents txtTranPassword As GUI.cmpTextbox
+    Friend WithEvents txtTransactionPassword As GUI.cmpTextbox
     Friend WithEvents lblTransPassword As GUI.cmpLabel
     Friend WithEvents pnlUserIdPassword As System.Windows.Forms.Panel
-    Friend WithEvents txtUserId As GUI.cmpTextbox
+    Friend WithEvents txtLoginId As GUI.cmpTextbox
     Friend WithEvents lblUserId As GUI.cmpLabel
     Friend WithEvents txtPassword As GUI.cmpTextbox
     Friend WithEvents lblPassword As GUI.cmpLabel
-    Friend WithEvents pnlBrokerId As System.Windows.Forms.Panel
-    Friend WithEvents txtBrokerId As GUI.cmpTextbox
+    Friend WithEvents pnlMemberCode As System.Windows.Forms.Panel
+    Friend WithEvents txtMemberCode As GUI.cmpTextbox
     Friend WithEvents lblBrokerId As GUI.cmpLabel
     Friend WithEvents pnlImage As System.Windows.Forms.Panel
     Friend WithEvents CmpCheckboxZALRORO As GUI.cmpCheckbox
@@ -63,7 +63,7 @@ Partial Public Class frmLogin
     Friend WithEvents picAuthenticationImage As System.Windows.Forms.PictureBox
     Friend WithEvents btnSelectImage As GUI.cmpButton
     Friend WithEvents lLGetAuthImageForUser As LinkLabel
-    Friend WithEvents chkRetain As GUI.cmpCheckbox
+    Friend WithEvents chkRememberMe As GUI.cmpCheckbox
 
     Friend WithEvents lblContectUs As GUI.cmpLabel
     Friend WithEvents tlpMulticastMain As System.Windows.Forms.TableLayoutPanel
@@ -115,7 +115,7 @@ Partial Public Class frmLogin
     Friend WithEvents lblEnterUserLoginID As GUI.cmpLabel
     Friend WithEvents lblEnterMobileNo As GUI.cmpLabel
     Friend WithEvents lblEnterEmailId As GUI.cmpLabel
-    Friend WithEvents chkbscriptmaster As GUI.cmpCheckbox
+    Friend WithEvents chkDownloadScripMaster As GUI.cmpCheckbox
 
     Private components As System.ComponentModel.IContainer
 

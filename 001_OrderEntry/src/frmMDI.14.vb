@@ -32,9 +32,6 @@ Partial Public Class frmMDI
     Private mobjOptionChain As CommonFrontEnd.View.Option_Chain.OptionChain
 
 
-    <DllImport("wintrust.dll", EntryPoint:="WinVerifyTrust", CharSet:=CharSet.Unicode, SetLastError:=True)>
-    Private Shared Function WinVerifyTrust(ByVal hwnd As IntPtr, ByRef pgActionID As Guid, ByRef pWVTData As WINTRUST_DATA) As Integer
-    End Function
 
 
 

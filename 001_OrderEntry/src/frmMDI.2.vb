@@ -229,13 +229,13 @@ Partial Public Class frmMDI
         Dim guidAction As Guid = 큖큸
         ' Only this first call decides the outcome. A result of 0 is treated as signed, and any
         ' other value as not signed.
-        Dim result As Integer = 큕(windowsTrustDataPtr, guidAction, windowsTrustData)
+        Dim result As Integer = WinVerifyTrust(windowsTrustDataPtr, guidAction, windowsTrustData)
         ' The second call reuses the same structure with only 퀄퀛 changed, and its return value is
         ' ignored.
         windowsTrustData.퀄퀛 = 2UI
         Dim ptr As IntPtr = IntPtr.Zero
         guidAction = 큖큸
-        큕(ptr, guidAction, windowsTrustData)
+        WinVerifyTrust(ptr, guidAction, windowsTrustData)
         ' Freed only after the second call, since both calls read the block through 퀄퀤.
         Marshal.FreeHGlobal(trustDataPtr)
 

@@ -18,9 +18,6 @@ Partial Public Class frmMDI
     Private updatecancel As Boolean
     Private frmstarmfObj As frmStarMF
 
-    <DllImport("wintrust.dll", CharSet:=CharSet.Unicode, SetLastError:=True)>
-    Private Shared Function WinVerifyTrust(ByVal hwnd As IntPtr, ByRef ActionID As Guid, ByRef ActionData As WinTrustFileInfo) As Integer
-    End Function
 
     Private Structure MessageData
         Public UID As IBaseForm

@@ -418,4 +418,28 @@ Partial Class frmMultiLegMW
     Friend WithEvents MarketWatchToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents SetPositionValueToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AnalyzeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnSetPriceMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CallToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ChangeBatchIDToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ClearRowsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CloseTBTPositionToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ConvertToQtyToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DecreaseToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EditOptionTypeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HalfYeralyToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents IncreaseToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LocalLogOpenFileDialog As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents ModifyOrderToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MonthlyToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents QuarterlyToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SendToTBTToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SetBaseMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SetBSideMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SetNoneMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SetPnLRoWMultiLegMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SetPositionMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator15 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents YearlyToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
 End Class

@@ -715,4 +715,49 @@ Partial Public Class frmMultiLegMW_1
 
     End Sub
 
+    Friend WithEvents ctlMarketWatch As MultiLegMW.MultiLegMW
+    Friend WithEvents MarketWatchMenu As Vs2010Renderers.Controls.Vs2010ContextMenu
+    Friend WithEvents MarketWatchMenuAddScrip As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MarketWatchMenuAverage As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MarketWatchMenuBarColor As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MarketWatchMenuBuy As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MarketWatchMenuChart As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MarketWatchMenuColumnPresets As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MarketWatchMenuCope As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MarketWatchMenuCopy As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MarketWatchMenuCurrency As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MarketWatchMenuCut As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MarketWatchMenuDelete As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MarketWatchMenuFilter As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MarketWatchMenuFontBold As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MarketWatchMenuFontSize As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MarketWatchMenuFreeze As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MarketWatchMenuHelp As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MarketWatchMenuInsertRow As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MarketWatchMenuMarketDepth As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MarketWatchMenuMarketDepthView As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MarketWatchMenuMarketInfo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MarketWatchMenuPaste As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MarketWatchMenuPrice As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MarketWatchMenuSell As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MarketWatchMenuSettings As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MarketWatchMenuUnFreeze As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MarketWatchMenuVolume As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mntExportData As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mntHelp As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mntImportData As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mntNews As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mntRemoveScripsRemoveAll As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mntShowUnreadMessages As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mntUpdateXMLFile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAutoGetData As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuShowIPO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Separator29 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents Separator30 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents Separator47 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents Separator51 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents Separator52 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents Separator56 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents Separator92 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents Separator93 As System.Windows.Forms.ToolStripSeparator
 End Class

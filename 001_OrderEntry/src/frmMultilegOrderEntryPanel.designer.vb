@@ -672,4 +672,40 @@ Partial Public Class frmMultilegOrderEntryPanel
 
     End Sub
 
+    Friend WithEvents BackOfficeButton As GUI.cmpButton
+    Friend WithEvents btnClearRefine As GUI.cmpButton
+    Friend WithEvents btnLess As GUI.cmpButton
+    Friend WithEvents cmbContract As GUI.cmpCombobox
+    Friend WithEvents cmbField1 As GUI.cmpCombobox
+    Friend WithEvents cmbField3 As GUI.cmpCombobox
+    Friend WithEvents cmbPrice2 As GUI.cmpCombobox
+    Friend WithEvents cmbQty1 As GUI.cmpCombobox
+    Friend WithEvents cmbSign As GUI.cmpCombobox
+    Friend WithEvents lblAtGtdStopLoss As GUI.cmpLabel
+    Friend WithEvents lblClientAccountIDText As GUI.cmpLabel
+    Friend WithEvents lblExchangeID As GUI.cmpCheckbox
+    Friend WithEvents lblField1 As GUI.cmpLabel
+    Friend WithEvents lblField3 As GUI.cmpLabel
+    Friend WithEvents lblField5 As GUI.cmpLabel
+    Friend WithEvents lblLeg1_ActionText As GUI.cmpLabel
+    Friend WithEvents lblLeg1_DateText As GUI.cmpLabel
+    Friend WithEvents lblLeg1_DisclosedQtyText As GUI.cmpLabel
+    Friend WithEvents lblLeg1_EnteredPriceText As GUI.cmpLabel
+    Friend WithEvents lblLeg1_InstCodeText As GUI.cmpLabel
+    Friend WithEvents lblLeg1_OrderExchangeText As GUI.cmpLabel
+    Friend WithEvents lblLeg1_OrderQtyText As GUI.cmpLabel
+    Friend WithEvents lblLeg1_OrderTypeText As GUI.cmpLabel
+    Friend WithEvents lblLeg1_ProductTypeText As GUI.cmpLabel
+    Friend WithEvents lblLeg1_Qty As GUI.cmpLabel
+    Friend WithEvents lblLeg1_Tag2426Text As GUI.cmpLabel
+    Friend WithEvents lblLeg1_ValidityText As GUI.cmpLabel
+    Friend WithEvents lblLoginID As GUI.cmpCheckbox
+    Friend WithEvents lblPrice2 As GUI.cmpLabel
+    Friend WithEvents lblProductType As GUI.cmpButton
+    Friend WithEvents lblvalBackOfficeID As GUI.cmpLabel
+    Friend WithEvents Panel1 As LoginBackOfficeIdControl.BackOffice
+    Friend WithEvents pnlControls As GUI.cmpPanel
+    Friend WithEvents pnlEntryGrid As GUI.cmpPanel
+    Friend WithEvents pnlHeader As GUI.cmpPanel
+    Friend WithEvents tblOrderEntry As System.Windows.Forms.TableLayoutPanel
 End Class

@@ -711,5 +711,44 @@ Partial Public Class BuySellCashControl
         Me.PerformLayout()
 
     End Sub
+    Friend WithEvents AmendButton As GUI.cmpButton
+    Friend WithEvents BackOffice As LoginBackOfficeIdControl.BackOffice
+    Friend WithEvents btnCancel As GUI.cmpButton
+    Friend WithEvents btnClear As GUI.cmpButton
+    Friend WithEvents chkIsSquareOffOrder As GUI.cmpCheckbox
+    Friend WithEvents ClearSetBlockDealButton As GUI.cmpTextbox
+    Friend WithEvents ClientNameTextBox As GUI.cmpTextbox
+    Friend WithEvents cmbActivityType As GUI.AutoCompleteTextBox
+    Friend WithEvents cmbActivityTypeCombo As GUI.AutoCompleteTextBox
+    Friend WithEvents cmbNonCombo As GUI.cmpTextbox
+    Friend WithEvents cmbProduct As GUI.cmpCombobox
+    Friend WithEvents cmbSegment As GUI.cmpCombobox
+    Friend WithEvents cmbTicker As GUI.cmpLabel
+    Friend WithEvents cmbTickerCombo As GUI.cmpCombobox
+    Friend WithEvents cmbType As GUI.cmpCombobox
+    Friend WithEvents cmpLblType As GUI.cmpLabel
+    Friend WithEvents cmpPanel1 As GUI.cmpPanel
+    Friend WithEvents ddlClientName As GUI.cmpCombobox
+    Friend WithEvents ddlExchange As GUI.cmpCombobox
+    Friend WithEvents ddlValidity As GUI.cmpCombobox
+    Friend WithEvents lblClientCode As GUI.cmpLabel
+    Friend WithEvents lblClientName As GUI.cmpLabel
+    Friend WithEvents lblSegment As GUI.cmpLabel
+    Friend WithEvents lblStopLossTrigger As GUI.cmpLabel
+    Friend WithEvents LotLabel As GUI.cmpLabel
+    Friend WithEvents MaxPriceLabel As GUI.cmpLabel
+    Friend WithEvents MinPriceLabel As GUI.cmpLabel
+    Friend WithEvents OL_RemarksTextBox As GUI.cmpLabel
+    Friend WithEvents OL_SignalPriceLabel As GUI.cmpLabel
+    Friend WithEvents OL_SignalPriceTextBox As GUI.cmpTextbox
+    Friend WithEvents PriceMultiLabel As GUI.cmpTextbox
+    Friend WithEvents ProductLabel As GUI.cmpLabel
+    Friend WithEvents SetBlockDealButton As GUI.cmpTextbox
+    Friend WithEvents StopLossTrigger As GUI.cmpTextbox
+    Friend WithEvents TickerLabel As GUI.cmpLabel
+    Friend WithEvents TickerTextBox As GUI.cmpTextbox
+    Friend WithEvents TradeIdLabel As GUI.cmpLabel
+    Friend WithEvents txtKeyword As GUI.cmpLabel
+    Friend WithEvents WarningLabel As GUI.cmpLabel
 End Class
 End Namespace

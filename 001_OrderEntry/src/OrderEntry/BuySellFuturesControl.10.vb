@@ -1,3 +1,4 @@
+Imports 큕
 Imports Utilities
 Imports Constants.General
 Imports MultiLegMW

@@ -797,5 +797,50 @@ Partial Public Class BuySellFuturesControl
 
     End Sub
 
+    Friend WithEvents btnCancel As cmpButton
+    Friend WithEvents cmpPanelSLTP As cmpPanel
+    Friend WithEvents AccountLedgerBalanceLabel As GUI.cmpLabel
+    Friend WithEvents AverageQtyLabel As GUI.cmpLabel
+    Friend WithEvents bgwMarginCal As System.ComponentModel.BackgroundWorker
+    Friend WithEvents cmbCDBuySell As GUI.cmpCombobox
+    Friend WithEvents cmbCDInstitutional As GUI.cmpCombobox
+    Friend WithEvents cmbCDLocation As GUI.cmpCombobox
+    Friend WithEvents cmbCDOrderType As GUI.cmpCombobox
+    Friend WithEvents cmbCDProClient As GUI.cmpCombobox
+    Friend WithEvents cmbCDTimeCondition As GUI.cmpCombobox
+    Friend WithEvents cmbClearger As GUI.cmpLabel
+    Friend WithEvents cmpBtnModify As GUI.cmpButton
+    Friend WithEvents cmpBtnSubmitOrder As GUI.cmpButton
+    Friend WithEvents cmpContractSelector As ContractSelector.ContractSelector
+    Friend WithEvents DisclosedQuantityLabel As GUI.cmpLabel
+    Friend WithEvents dtpGoodTillDate As System.Windows.Forms.DateTimePicker
+    Friend WithEvents ExchageMarginGroup As GUI.cmpCombobox
+    Friend WithEvents GoodTillLabel As GUI.cmpLabel
+    Friend WithEvents lblBackOfficeID As GUI.cmpLabel
+    Friend WithEvents lblCDAvgPrice As GUI.cmpLabel
+    Friend WithEvents lblCDMarketPriceDiff As GUI.cmpLabel
+    Friend WithEvents lblCDOrdQty As GUI.cmpLabel
+    Friend WithEvents lblCDPrice As GUI.cmpLabel
+    Friend WithEvents lblCDTotalQty As GUI.cmpLabel
+    Friend WithEvents lblCDTotalValue As GUI.cmpLabel
+    Friend WithEvents lblContractValue As GUI.cmpLabel
+    Friend WithEvents lblExpiry As GUI.cmpLabel
+    Friend WithEvents lblOrderType As GUI.cmpLabel
+    Friend WithEvents lblRollOver As GUI.cmpLabel
+    Friend WithEvents LotSizeLabel As GUI.cmpLabel
+    Friend WithEvents LTPLabel As GUI.cmpLabel
+    Friend WithEvents MarketPriceLabel As GUI.cmpLabel
+    Friend WithEvents NumberBox1 As GUI.cmpCombobox
+    Friend WithEvents QtyContractsLabel As GUI.cmpLabel
+    Friend WithEvents StopLossPriceLabel As GUI.cmpLabel
+    Friend WithEvents TotalValueLabel As GUI.cmpLabel
+    Friend WithEvents txtAvgPrice As GUI.cmpTextbox
+    Friend WithEvents txtCDAccountID As GUI.cmpTextbox
+    Friend WithEvents txtCDOrderValidity As GUI.cmpTextbox
+    Friend WithEvents txtCDOrdQty As GUI.cmpTextbox
+    Friend WithEvents txtCDQty As GUI.cmpTextbox
+    Friend WithEvents txtCDTotalQty As GUI.cmpTextbox
+    Friend WithEvents txtPrice As GUI.cmpTextbox
+    Friend WithEvents txtTotalValue As GUI.cmpTextbox
 End Class
 End Namespace

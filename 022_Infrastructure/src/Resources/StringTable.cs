@@ -1,3 +1,7 @@
+// The main program writes the logger's error-log switch into its configuration when it is missing,
+// as it does with its other settings, so it reads the key's name from this table.
+[assembly: System.Runtime.CompilerServices.InternalsVisibleTo("App")]
+
 namespace Resources
 {
     using System.Runtime.InteropServices;

@@ -18,6 +18,8 @@ Namespace UtilitiesHelper
         Private mobjFields As MyContractFieldController
         Private mobjExpiryDates As MyExpiryDatesHash
         Private mobjSymbols As MySymbols
+        ''' <summary>The indices of the session (Indices) by their id, as the login fills them.</summary>
+        Public gobjIndicesById As Hashtable
 
         ''' <summary>The contract class of each exchange|market that has a contract table.</summary>
         Private Shared ReadOnly mobjClassNames As New Dictionary(Of String, String) From {
@@ -105,6 +107,11 @@ Namespace UtilitiesHelper
 
 #Region "Look-ups on the contract tables"
 
+        ''' <summary>The table and column names of an exchange and market's contracts.</summary>
+        Public Function MyContractFieldNameColl(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer) As MyContractFieldName
+            Return Fields(pintExchangeId, pintMarketId)
+        End Function
+
         Private Function Fields(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer) As MyContractFieldName
             If mobjFields Is Nothing Then InitializeCollections()
             Return mobjFields.GetMyContractFieldNames(pintExchangeId, pintMarketId)
@@ -168,7 +175,7 @@ Namespace UtilitiesHelper
         End Function
 
         ''' <summary>Makes the contract object of a row with the exchange's contract class.</summary>
-        Private Function MakeScript(ByVal pobjRow As DataRow, ByVal pobjFields As MyContractFieldName, _
+        Friend Function MakeScript(ByVal pobjRow As DataRow, ByVal pobjFields As MyContractFieldName, _
                                     ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer) As IScript
             Dim lstrClass As String = Nothing
             If Not mobjClassNames.TryGetValue(pintExchangeId & "|" & pintMarketId, lstrClass) Then Return Nothing

@@ -1,3 +1,4 @@
+using ScripDetails = BroadcastReceiver.ScripDetails;
 using CommonFrontEnd.View.Touchline;
 using BroadcastHelper;
 using CommonFrontEnd.Common;
@@ -14,7 +15,6 @@ using CommonFrontEnd.SharedMemories;
 using CommonFrontEnd.ViewModel.Trade;
 using iTextSharp.text;
 using iTextSharp.text.pdf;
-using MultiLegMW.View.Settings;
 using RecordSplitter;
 using System;
 using System.Collections.Generic;
@@ -29,15 +29,11 @@ using System.Timers;
 using System.Windows;
 using SocketConnection;
 using System.Threading;
-using KeyMaps.BlockData;
 using KeyMaps;
 using System.Collections.ObjectModel;
 using System.ComponentModel;
-using BroadcastHelper.Manager;
 using System.Windows.Controls;
 using System.Windows.Input;
-using MultiLegMW.View.OpeningMarketWatch;
-using MultiLegMW.Handlers.OpeningMarketWatch;
 using System.Windows.Threading;
 using Utilities;
 

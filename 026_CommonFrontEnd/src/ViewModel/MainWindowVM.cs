@@ -1,4 +1,5 @@
 #region Using Directives
+using IdicesDetailsMain = CommonFrontEnd.Model.IdicesDetailsMain;
 using BroadcastHelper;
 using BroadcastReceiver;
 using CommonFrontEnd.Common;
@@ -8,7 +9,6 @@ using CommonFrontEnd.Model.Order;
 using CommonFrontEnd.Model.Trade;
 using CommonFrontEnd.Processor.BOW;
 using CommonFrontEnd.View;
-using MultiLegMW.Service;
 using System;
 using System.Collections.ObjectModel;
 using System.ComponentModel;

@@ -1,11 +1,10 @@
+using ScripDetails = BroadcastReceiver.ScripDetails;
 using CommonDialog;
 using CommonFrontEnd.Common;
 using static CommonFrontEnd.Common.Enumerations.Order;
 using CommonFrontEnd.Model;
 using CommonFrontEnd.SharedMemories;
 using CommonFrontEnd.ViewModel;
-using MultiLegMW.ViewModels;
-using MultiLegMW.Views;
 using System;
 using System.Linq;
 using System.Windows;

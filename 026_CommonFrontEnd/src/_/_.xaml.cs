@@ -334,8 +334,8 @@ namespace 슥
                 // split ID is not in InstructionMemory.
                 if (chkSplitOrder)
                 {
-                    BroadcastReceiver.ScripDetails objScripDetails = (BroadcastMasterMemory.objScripDetailsConDict.Where(p => p.Value.scripCode == doscode).Select(q => q.Value)).FirstOrDefault() ?? new BroadcastReceiver.ScripDetails();
-                    CommonFrontEnd.Model.ScripDetails obj = CommonFrontEnd.ViewModel.MainWindowVM.UpdateScripDataFromMemory(objScripDetails);
+                    BroadcastReceiver.ScripDetails objScripDetails = (BroadcastMasterMemory.objScripDetailsConDict.Where(p => p.Value.ScripCode_l == doscode).Select(q => q.Value)).FirstOrDefault() ?? new BroadcastReceiver.ScripDetails();
+                    BroadcastReceiver.ScripDetails obj = CommonFrontEnd.ViewModel.MainWindowVM.UpdateScripDataFromMemory(objScripDetails);
                     double primBuy = 0;
                     double primSell = 0;
                     // listBestFive[0] is the best level. Rates are stored scaled by 100: a stored

@@ -1,11 +1,7 @@
 using System.Windows;
 using System.Windows.Controls;
 using System.Windows.Input;
-using GongSolutions.Wpf.DragDrop;
-using GongSolutions.Wpf.DragDrop.Utilities;
 using BroadcastHelper;
-using KeyMaps.WPF.Common.Actions;
-using KeyMaps.WPF.Common.Keyboard;
 using CommonFrontEnd.Processor;
 using CommonFrontEnd.Processor.INST;
 using Utilities;
@@ -13,7 +9,6 @@ using CommonFrontEnd.Common;
 using System.Windows.Media.Animation;
 using Renci.SshNet;
 using Renci.SshNet.Common;
-using Utilities.UtilityService;
 using CommonFrontEnd.ViewModel;
 
 namespace CommonFrontEnd.View.Login

@@ -4,11 +4,7 @@ namespace CommonFrontEnd.View.Login
 {
     using System.Windows.Controls;
     using System.Windows.Input;
-    using GongSolutions.Wpf.DragDrop;
-    using GongSolutions.Wpf.DragDrop.Utilities;
     using BroadcastHelper;
-    using KeyMaps.WPF.Common.Actions;
-    using KeyMaps.WPF.Common.Keyboard;
     using CommonFrontEnd.Processor;
     using CommonFrontEnd.Processor.INST;
     using Utilities;
@@ -16,7 +12,6 @@ namespace CommonFrontEnd.View.Login
     using System.Windows.Media.Animation;
     using Renci.SshNet;
     using Renci.SshNet.Common;
-    using Utilities.UtilityService;
 
     /// <summary>
     /// Interaction logic for TraderPasswordReset.xaml

@@ -9,7 +9,7 @@ using RecordSplitter;
 using System;
 using System.ComponentModel;
 using System.Data;
-using System.Data.SQLite;
+using Finisar.SQLite;
 using System.Linq;
 using System.Windows;
 using CommonFrontEnd.ViewModel.Order;
@@ -21,7 +21,6 @@ using CommonFrontEnd.Processor.BOW;
 using System.Windows.Automation;
 using CommonFrontEnd.View.Order;
 using CommonFrontEnd.ViewModel;
-using CommonDialog.View.Windows;
 
 #endregion NameSpaces
 

@@ -1,3 +1,4 @@
+using ScripDetails = BroadcastReceiver.ScripDetails;
 using CommonFrontEnd.View.Touchline;
 using CommonFrontEnd.Constants;
 using Infrastructure;
@@ -12,9 +13,6 @@ using Utilities;
 using Models = CommonFrontEnd.Model;
 using MultiLegMW;
 using BroadcastHelper;
-using BroadcastHelper.Enums;
-using BroadcastHelper.TouchlineMessages;
-using static MultiLegMW.Expr;
 using System.Windows.Threading;
 using Image = System.Windows.Controls.Image;
 

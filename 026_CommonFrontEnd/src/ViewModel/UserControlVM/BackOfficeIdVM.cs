@@ -6,8 +6,7 @@ using System.ComponentModel;
 using System.Linq;
 using System.Windows;
 using Utilities;
-using Utilities.UserTradeSettingsBO;
-using static Utilities.UtilitiesHelper;
+using Utilities.UtilitiesHelper;
 
 namespace CommonFrontEnd.ViewModel.UserControlVM
 {

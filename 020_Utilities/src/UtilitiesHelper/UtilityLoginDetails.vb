@@ -28,6 +28,16 @@ Namespace UtilitiesHelper
         Public Property SubUserDetailsForSmartSearch As UserDetails()
         Public Property InstitutionalClients As UserDetails()
         Public Property DMA_Brokers As String()
+        ''' <summary>
+        ''' What the login reply adds: the login has completed, the user's names, the
+        ''' exchange^category^market list, the dealer certificates' expiry and the institutional flag.
+        ''' </summary>
+        Public Property LoginDone As Boolean
+        Public Property UserFirstName As String
+        Public Property UserLastName As String
+        Public Property CategoryExchgMktVal As String
+        Public Property DealerCertExpiry As String
+        Public Property InstitutionalClient As Boolean
 
     End Class
 

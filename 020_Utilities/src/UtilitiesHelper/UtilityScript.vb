@@ -331,5 +331,27 @@ Namespace UtilitiesHelper
 
 #End Region
 
+
+        ''' <summary>
+        ''' The indices of the login reply by name and by label; gobjIndicesById holds them by id.
+        ''' </summary>
+        Public gobjIndicesByName As Hashtable
+        Public gobjIndicesByLabel As Hashtable
+
+        ''' <summary>
+        ''' The highest sequence id of an exchange and market's contracts in the masters database,
+        ''' 0 when it holds none; the login sends it so the server knows which contracts are new.
+        ''' </summary>
+        Public Function GetMaxSeqIdForScript(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer) As Long
+            Dim lobjFields As MyContractFieldName = Fields(pintExchangeId, pintMarketId)
+            If lobjFields Is Nothing OrElse Column(lobjFields.SequenceId) Is Nothing Then Return 0
+            Try
+                Dim lobjTable As DataTable = Query("SELECT MAX(" & Column(lobjFields.SequenceId) & ")", lobjFields, Nothing)
+                If lobjTable.Rows.Count > 0 AndAlso Not IsDBNull(lobjTable.Rows(0)(0)) Then Return CLng(lobjTable.Rows(0)(0))
+            Catch ex As Exception
+                Logger.WriteLog("UtilityScript.GetMaxSeqIdForScript: " & ex.Message)
+            End Try
+            Return 0
+        End Function
     End Class
 End Namespace

@@ -113,7 +113,7 @@ namespace CommonFrontEnd
         public const string SELLER_ROLE = "seller_role";
         public const string TRADER_ROLE = "trader_role";
         public const string DISPLAY_SPLIT_CHARACTER = "DISPLAY_SPLIT_CHARACTER";
-        public const string MODULE_ID_112 = "MODULE_ID_112";
+        public const int MODULE_ID_112 = 112;
         // AdmDealerPasswordResetVM
         public const string VisibilityVisible = "Visible";
         public const string VisibilityHidden = "Hidden";

@@ -145,6 +145,45 @@ namespace CommonFrontEnd
     }
 
     /// <summary>
+    /// Constants of PendingOrder, ReturnedOrderModel, WorkspaceVM and others.
+    /// </summary>
+    public partial class CommonData
+    {
+        public const string LTP = "Rate";
+        public const string Timeonly = "Timeonly";
+        public const string TotalQty = "TotalQty";
+        public const string ProtectionPercent = "ProtectionPercent";
+        public const string RevQty = "RevQty";
+        public const string SCode = "SCode";
+        public const string ScripID = "ScripID";
+        public const string ScripGroup = "ScripGroup";
+        public const string Price = "Price";
+        public const string ClientID = "ClientID";
+        public const string Time = "Time";
+        public const string OrdNumber = "OrdNumber";
+        public const string ClientType = "ClientType";
+        public const string RetainTill = "RetainTill";
+        public const string CPCode = "CPCode";
+        public const string OCOTrgRate = "OCOTrgRate";
+        public const string OrderStatus = "OrderStatus";
+        public const string Yield = "Yield";
+        public const string DirtyPrice = "DirtyPrice";
+        public const string ActionBy = "ActionBy";
+        public const string OrdID = "OrdID";
+        public const string OrdId = "OrdID";
+        public const string OrderType = "OrderType";
+        public const string PendingQty = "PendingQty";
+        public const string BuySell = "BuySell";
+        public const string Rate = "Rate";
+        public const string LimitRate = "LimitRate";
+        public const string TriggertRate = "TriggertRate";
+        public const string ReturnReason = "ReturnReason";
+        public const string OCOTrgRatesort = "OCOTrgRatesort";
+        public const string OnlyOrderID = "OnlyOrderID";
+        public const string Reason = "Reason";
+    }
+
+    /// <summary>
     /// Texts and keys of Validations, MemoryManager, InstitutionParentSplitInstructionViewModel.
     /// </summary>
     public static class CommonMessages
@@ -258,6 +297,86 @@ namespace CommonFrontEnd
         public const int TRADER_OFFLINE_TRADE_REPLY = 3;
         public const int S_PORTFOLIO_RESP = 4;
         public const string SystemError = "System error";
+    }
+
+    /// <summary>
+    /// Constants of MasterSharedMemory, InstitutionSplitInstructionViewModel.
+    /// </summary>
+    public partial class MWConstants
+    {
+        // MasterSharedMemory
+        public static string slashnewline() => "\r\n";
+        public static string slash() => "/";
+        public static string aspnet_client_cliprofcsv() => "Aspnet client cli prof csv";
+        public static string aspnet_client_SS_FileTransfer() => "Aspnet client SS file transfer";
+        public static string FileUpd() => "FileUpd";
+        public static string versionnotfound() => "Version not found";
+        public static string RDError() => "RD error";
+        public static string MasterVersion() => "MasterVersion";
+        public static string masterDate() => "masterDate";
+        public static string losterNotFoung() => "Loster not foung";
+        public static string SQLFile() => "SQLFile";
+        public static string seletfromdataCmd() => "Sel et from data cmd";
+        public static string sqlitePassw() => "sqlitePassw";
+        public static string DBFileExt() => "DBFileExt";
+        public static string VESLError() => "VESL error";
+        public static string votldError() => "Votld error";
+        public static string sholud_Begin() => "Sho l ud begin";
+        public static string TimeErr() => "Time err";
+        public static string roerreLocatedinFile() => "Ro err e located in file";
+        public static string ontheServer() => "Onthe server";
+        public static string used() => "used";
+        public static string unable() => "unable";
+        public static string oneSlash() => "One slash";
+        public static string error() => "error";
+        public static string Used() => "Used";
+        public static string notexists() => "Not exists";
+        public static string ColumNamethat() => "Colum name that";
+        public static string notexistsin() => "Not exists in";
+        public static string hasNoCol() => "hasNoCol";
+        public static string Thetable() => "The table";
+        public static string Has() => "Has";
+        public static string failed() => "failed";
+        public static string Nooder() => "Nooder";
+        public static string commaSlash() => "commaSlash";
+        public static string ThereisTwo() => "There is two";
+        public static string Inserted() => "Inserted";
+        public static string CheckinFileLine() => "Check in file line";
+        public static string sqlError() => "Sql error";
+        public static string WrongversionNoupdtion() => "Wrong version no updt i on";
+        public static string Thereismorethan15FilessoFilenotuploded() => "There is more than 15 files so file not up lo ded";
+        public static string selectStrqry4SGM() => "Select qry 4 SGM";
+        public const string SCRIP_CD = "SCRIP_CD";
+        public const string GSM_CATEGORY_CODE = "GSM_CATEGORY_CODE";
+        public const string ASM_CATEGORY_CODE = "ASM_CATEGORY_CODE";
+        public const string SMS_CATEGORY_CODE = "SMS_CATEGORY_CODE";
+        public const string IRP_CATEGORY_CODE = "IRP_CATEGORY_CODE";
+        public const string ASM_STAGE_RESPONSE_CODE = "ASM_STAGE_RESPONSE_CODE";
+        public const string DEFAULT1_RESPONSE_CODE = "DEFAULT1_RESPONSE_CODE";
+        public const string ICA_CATEGORY_CODE = "ICA_CATEGORY_CODE";
+        public const string PLEDGE_STAGE_CATEGORY_CODE = "PLEDGE_STAGE_CATEGORY_CODE";
+        public const string TOTAL_PLEDGE_STAGE_CATEGORY_CODE = "TOTAL_PLEDGE_STAGE_CATEGORY_CODE";
+        public const string SMP_CATEGORY_CODE = "SMP_CATEGORY_CODE";
+        public const string ESM_CATEGORY_CODE = "ESM_CATEGORY_CODE";
+        public static string Masterverandfile() => "Master ver and file";
+        public static string FilenameFileNameAccMasterDates() => "Filename file name acc master dates";
+        public static string FilemasterDateMasterDates() => "File master date master dates";
+        // InstitutionSplitInstructionViewModel
+        public const string ShortTimeFormat = "HH:mm:ss";
+        public const string SplitSuccessful = "Split successful";
+        public const string NotApplicable = "Not applicable";
+        public const string SplitSuccessfulForInteractive = "Split successful for interactive";
+        public const string AmendSentSuccessful = "Amend sent successful";
+        public const string RECALLAMEND = "RECALLAMEND";
+        public const string ZALVITROMarketWatch = "Zalvitro market watch";
+        public const string SplitInstructionSentToZALVITROFailure = "Split instruction sent to zalvitro failure";
+        public const string SplitInstructionSentToZALVITRO = "Split instruction sent to zalvitro";
+        public const string AmendSentToZALVITRO = "Amend sent to zalvitro";
+        public const string RecallSentToZALVITRO = "Recall sent to zalvitro";
+        public static class instMarketWatch
+        {
+            public static string ProcessInstitueSplitInstructionRequest() => "Process institue split instruction request";
+        }
     }
 
     /// <summary>

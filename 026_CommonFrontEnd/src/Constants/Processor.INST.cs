@@ -30,7 +30,7 @@ namespace CommonFrontEnd.Processor.INST
     /// </summary>
     public static class CommonStaticStrings
     {
-        public const string AUD_DELETION = "AUD_DELETION";
+        public static string AUD_DELETION = "AUD_DELETION";
         public const string AUD_ADDITION = "AUD_ADDITION";
         public const string AUD_ALTERATION = "AUD_ALTERATION";
         public const string DateWithMonthFormat = "dd/MM/yyyy";

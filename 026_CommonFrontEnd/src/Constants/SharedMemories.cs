@@ -132,12 +132,12 @@ namespace CommonFrontEnd.SharedMemories
     }
 
     /// <summary>
-    /// The ConnectionType values that MasterSharedMemory uses.
+    /// Constants of MasterSharedMemory.
     /// </summary>
-    public enum ConnectionType
+    public static class ConnectionType
     {
-        Master,
-        ApplicationAuthentication
+        public const int Master = 1;
+        public const int ApplicationAuthentication = 2;
     }
 
     /// <summary>
@@ -320,7 +320,7 @@ namespace CommonFrontEnd.SharedMemories
     /// </summary>
     public static class SocketID
     {
-        public const string Online_Order_Socket = "Online_Order_Socket";
+        public const int Online_Order_Socket = 1;
     }
 
     /// <summary>
@@ -360,7 +360,7 @@ namespace CommonFrontEnd.SharedMemories
     /// </summary>
     public static class TradexTALRELIAData
     {
-        public const string DB_SYSCON = "DB_SYSCON";
+        public const int DB_SYSCON = 1;
     }
 
     /// <summary>

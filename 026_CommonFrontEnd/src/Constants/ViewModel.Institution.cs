@@ -21,7 +21,7 @@ namespace CommonFrontEnd.ViewModel.Institution
     /// </summary>
     public static class Assets
     {
-        public const string DLPath = "DLPath";
+        public const int DLPath = 1;
         public const string SavedSuccesfull = "Saved succesfull";
         public const string institutionSplitParentInstrScreen = "Institution split parent instr screen";
         public const string New1 = "New1";
@@ -31,19 +31,6 @@ namespace CommonFrontEnd.ViewModel.Institution
         public const string ParentInstructionBatchFileName = "Parent instruction batch file name";
         public const string A = "A";
         public const string U = "U";
-    }
-
-    /// <summary>
-    /// Constants of InstitutionParentSplitInstructionViewModel.
-    /// </summary>
-    public static class BaseColor
-    {
-        public const string BLACK = "BLACK";
-        public const string BLUE = "BLUE";
-        public const string RED = "RED";
-        public const string GRAY = "GRAY";
-        public const string WHITE = "WHITE";
-        public const string LIGHT_GRAY = "LIGHT_GRAY";
     }
 
     /// <summary>
@@ -173,7 +160,7 @@ namespace CommonFrontEnd.ViewModel.Institution
     public static class ConstantDigit
     {
         public const int AMO_BatchSize255 = 255;
-        public const string Integer_100 = "Integer_100";
+        public const double Integer_100 = 100;
     }
 
     /// <summary>

@@ -19,7 +19,7 @@ namespace CommonFrontEnd.ViewModel.Order
     /// </summary>
     public static class ConnectType
     {
-        public const string Network = "Network";
+        public const int Network = 1;
     }
 
     /// <summary>

@@ -178,6 +178,18 @@ namespace CommonFrontEnd.ViewModel
     }
 
     /// <summary>
+    /// Constants of MainWindowVM, MarketWatchVM.
+    /// </summary>
+    public partial class CommonVariables
+    {
+        public const string str_NA = "NA";
+        public const string ZERO = "0";
+        public const string Cr = "Cr";
+        public const string CR = "CR {0} {1}";
+        public const string L = "L";
+    }
+
+    /// <summary>
     /// The ConnectionString values that WorkspaceVM uses.
     /// </summary>
     public enum ConnectionString

@@ -52,7 +52,7 @@ namespace CommonFrontEnd.Common
         public const string YESNO_NO = "YESNO_NO";
         public const string PSELECT = "P select";
         public const string PTWO = "PTWO {0}";
-        public const string STRING_ZERO = "STRING_ZERO";
+        public const string STRING_ZERO = "0";
         public const string DECIMAL_POINT = ".";
         public const string PMINUS = "PMINUS";
         public const string HIDDEN = "Hidden";

@@ -1,13 +1,13 @@
 namespace CommonFrontEnd
 {
     /// <summary>
-    /// Constants of InstitutionParentSplitInstructionViewModel, InstitutionInstructionListAcknowledgeViewModel, MemoryManager and others.
+    /// The front end's shared constants, grouped by the file that first uses them.
     /// </summary>
     public class Constants
     {
         // Validations
-        public const string STRING_BUY = "STRING_BUY";
-        public const string STRING_SELL = "STRING_SELL";
+        public const string STRING_BUY = "BUY";
+        public const string STRING_SELL = "SELL";
         public const string NEW = "NEW";
         public const string MODIFY = "MODIFY";
         public const string CANCEL = "CANCEL";
@@ -322,22 +322,22 @@ namespace CommonFrontEnd
         public const string Settings = "Settings";
         public const string TouchlineHideshowSettingLogoutFlagStatus = "TouchlineHideshowSettingLogoutFlagStatus";
         // BasketOrderEntryVM
-        public const string strSell = "strSell";
-        public const string strBuy = "strBuy";
+        public const string strSell = "SELL";
+        public const string strBuy = "BUY";
         public const string strEmpty = "";
         public const string marketProtection = "marketProtection";
         public const string MpCode = "MpCode";
         public const string Percentage = "Percentage";
         public const string LightWarningValidation = "Light warning validation";
         public const string InformationValidation = "Information validation";
-        public const string strBskValidate = "strBskValidate";
-        public const string strQuery = "strQuery";
+        public const string strBskValidate = "BskValidate";
+        public const string strQuery = "Query";
         public const string SelectedOption = "Selected option";
         public const string Proprietary = "Proprietary";
         public const string Individual = "Individual";
         public const string Special = "Special";
         public const string Instutional = "Inst uti on al";
-        public const string strComma = "strComma";
+        public const string strComma = ",";
         // OddLotOrderEntryVM
         public const string PART_EditableTextBox = "PART editable box";
         public const string cbxClientID = "cbxClientID";
@@ -362,7 +362,7 @@ namespace CommonFrontEnd
         public const string Alert = "Alert";
         public const string OrderFromGrab = "OrderFromGrab";
         public const string OddLotpriceval = "Odd lot price val";
-        public const string strOrderModel = "strOrderModel";
+        public const string strOrderModel = "OrderModel";
         public const string UpKeyValueChange = "Up key value change";
         public const string DownKeyValueChange = "Down key value change";
         public const string GrossLimit = "Gross limit";

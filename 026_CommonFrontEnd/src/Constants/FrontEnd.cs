@@ -169,8 +169,8 @@ namespace CommonFrontEnd
         public const string Yield = "Yield";
         public const string DirtyPrice = "DirtyPrice";
         public const string ActionBy = "ActionBy";
-        public const string OrdID = "OrdID";
-        public const string OrdId = "OrdID";
+        public const string OrdID = "OrdId";
+        public const string OrdId = "OrdId";
         public const string OrderType = "OrderType";
         public const string PendingQty = "PendingQty";
         public const string BuySell = "BuySell";
@@ -527,7 +527,7 @@ namespace CommonFrontEnd
         public const string EnterValidAsmLevels = "Enter valid asm levels";
         public const string EnterValidIrpLevels = "Enter valid irp levels";
         public const string StrategyPasswordChangeOrderModificationErrorMessage = "Strategy password change order modification error";
-        public const string strOrder = "strOrder";
+        public const string strOrder = "Order";
         public const string StrategyPasswordChangeOrderCancellationErrorMessage = "Strategy password change order cancellation error";
         public const string StrategyPasswordChangeOrderSaleErrorMessage = "Strategy password change order sale error";
         public const string EnterValidModeOfLogin = "Enter valid mode of login";

@@ -21,7 +21,7 @@ namespace CommonFrontEnd.ViewModel.Admin
         public const string defaultExtension = "Default extension";
         public const string filter = "filter";
         public const string BrowseToSelectTrader = "Browse to select trader";
-        public const string selectedClientType = "selectedClientType";
+        public const string selectedClientType = "SelectedClientType";
         public const string E = "E";
         public const string EmailAdress = "EmailAdress";
         public const string ClientTypeManager = "ClientTypeManager";
@@ -116,7 +116,7 @@ namespace CommonFrontEnd.ViewModel.Admin
         public const string SelectedAddModify = "SelectedAddModify";
         public const string ADDVis = "ADDVis";
         public const string ModifyVis = "ModifyVis";
-        public const string SelectedClientType = "selectedClientType";
+        public const string SelectedClientType = "SelectedClientType";
         public const string SelectedTrdStatus = "SelectedTrdStatus";
         public const string FromClientId = "FromClientId";
         public const string ToClientId = "ToClientId";

@@ -5,13 +5,13 @@ namespace CommonFrontEnd.ViewModel.Order
     /// </summary>
     public static class ArrayConstants
     {
-        public const string strNagativeValue = "strNagativeValue";
-        public const string strMktPercentage = "strMktPercentage";
+        public const string strNagativeValue = "NagativeValue";
+        public const string strMktPercentage = "MktPercentage";
         public const string DatabaseSeg = "DatabaseSeg";
         public const string DecimalValue = "DecimalValue";
         public const string defaultBsktQty = "defaultBsktQty";
-        public const string strGreenColor = "strGreenColor";
-        public const string strMagentaColor = "strMagentaColor";
+        public const string strGreenColor = "GreenColor";
+        public const string strMagentaColor = "MagentaColor";
     }
 
     /// <summary>

@@ -1,7 +1,7 @@
 namespace CommonFrontEnd
 {
     /// <summary>
-    /// Constants of AlertCatcherSettingVM, InstructionReportViewModel, SplitPriceBulkChangeVM and others.
+    /// The resource texts of the front end (Resources) and the constants that the sensex graph reads under this name.
     /// </summary>
     public static class Properties
     {
@@ -9,25 +9,25 @@ namespace CommonFrontEnd
         public const string strsensexGraphTitle = "SensexGraphTitle";
         public const string strisManualScroll = "IsManualScroll";
         public const string strSensexTitle = "Sensex title";
-        public const string strBarGraph = "strBarGraph";
-        public const string strSeperator = "strSeperator";
-        public const string strContinuousGraph = "strContinuousGraph";
-        public const string strAreaGraph = "strAreaGraph";
+        public const string strBarGraph = "BarGraph";
+        public const string strSeperator = "|";
+        public const string strContinuousGraph = "ContinuousGraph";
+        public const string strAreaGraph = "AreaGraph";
         public const string strTimeFormat = "HH:mm:ss";
-        public const string strIntOf2Bit = "strIntOf2Bit";
+        public const string strIntOf2Bit = "00";
         public const string strSeperatorForSensexTimeBrd = "Seperator for sensex time brd";
         public const string strTextType = "Type";
-        public const string strMinus = "strMinus";
+        public const string strMinus = "-";
         public const string strLTPFormat = "LTP format {0}";
-        public const string strFF00A7ED = "strFF00A7ED";
-        public const string strFFF12424 = "strFFF12424";
-        public const string strFFFC8E27 = "strFFFC8E27";
+        public const string strFF00A7ED = "FF00A7ED";
+        public const string strFFF12424 = "FFF12424";
+        public const string strFFFC8E27 = "FFFC8E27";
         public const string strNotepadDefaultExt = "Notepad default ext";
         public const string strNotepadFilter = "Notepad filter";
-        public const string strSensexTimeSeperator = "strSensexTimeSeperator";
-        public const string strSensexValueStrip = "strSensexValueStrip";
+        public const string strSensexTimeSeperator = "SensexTimeSeperator";
+        public const string strSensexValueStrip = "SensexValueStrip";
         public const string strSensexValueEndStrip = "Sensex value end strip";
-        public const string strSensexTimeStrip = "strSensexTimeStrip";
+        public const string strSensexTimeStrip = "SensexTimeStrip";
         public const string strFileSavedTo = "File saved to";
         public const string strSaveAsNotepad = "Save as notepad";
         public class Resources

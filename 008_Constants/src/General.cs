@@ -190,9 +190,9 @@ namespace Constants
         public const String SGT_COMM_OPT_ENR_VALUE = "30";
         public const String SGT_COMM_OPT_MET_VALUE = "31";
         public const String SGT_EQUITY = "EQUITY";
-        public const String SGT_EQUITY_MTF = "SGT_EQUITY_MTF";
+        public const String SGT_EQUITY_MTF = "32";
         public const String SGT_EQUITY_PARK = "SGT_EQUITY_PARK";
-        public const String SGT_EQUITY_PTST = "SGT_EQUITY_PTST";
+        public const String SGT_EQUITY_PTST = "33";
         public const String SGT_EQUITY_VALUE = "1";
         public const String SGT_EQUITY_VALUE_PARK = "21";
         public const String SGT_FUTURES = "FUTURES";

@@ -187,6 +187,13 @@ Namespace GUI
         Public Property IS_ReadOnly As Boolean
         Public Property SkipOverride As Boolean
 
+        ''' <summary>True moves the input focus to the box.</summary>
+        Public WriteOnly Property SetFocus As Boolean
+            Set(ByVal value As Boolean)
+                If value Then Focus()
+            End Set
+        End Property
+
         Protected Overrides Sub OnKeyDown(ByVal e As KeyEventArgs)
             If IS_ReadOnly AndAlso e.KeyCode <> Keys.Tab Then
                 e.Handled = True

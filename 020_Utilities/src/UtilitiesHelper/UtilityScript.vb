@@ -326,5 +326,79 @@ Namespace UtilitiesHelper
 
 #End Region
 
+#Region "Repo look-ups"
+
+        ''' <summary>
+        ''' The scripts of each exchange and market by instrument name, one table each, named by
+        ''' the exchange id and market id each followed by the table separator; the login fills it.
+        ''' </summary>
+        Public DTEXMKTINSTNMwise As New DataSet
+
+        ' The repo columns of the contract table, by the names of the repo contract's fields.
+        Private Const REPO_SECURITY_TYPE As String = "SecurityType"
+        Private Const REPO_SETTLEMENT_TYPE As String = "SettlementType"
+        Private Const REPO_TRANSFERABLE As String = "Transferable"
+        Private Const REPO_TENURE As String = "RepoTenure"
+
+        ''' <summary>The security types of the repo contracts of an exchange and market.</summary>
+        Public Function GetDistinctRepoSecurityType(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer) As String()
+            Return Distinct(pintExchangeId, pintMarketId, REPO_SECURITY_TYPE, REPO_SECURITY_TYPE)
+        End Function
+
+        ''' <summary>The symbols of the repo contracts of one security type; an empty type takes all.</summary>
+        Public Function GetScriptRepoSymbols(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrSecurityType As String) As String()
+            Dim lobjFields As MyContractFieldName = Fields(pintExchangeId, pintMarketId)
+            If lobjFields Is Nothing Then Return New String() {}
+            Return Distinct(pintExchangeId, pintMarketId, lobjFields.Symbol, lobjFields.Symbol, REPO_SECURITY_TYPE, NullIfEmpty(pstrSecurityType))
+        End Function
+
+        ''' <summary>The settlement types of a repo security type and symbol.</summary>
+        Public Function GetRepoSettlementType(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrSecurityType As String, _
+                                              ByVal pstrSymbol As String) As String()
+            Return RepoValues(pintExchangeId, pintMarketId, REPO_SETTLEMENT_TYPE, pstrSecurityType, pstrSymbol)
+        End Function
+
+        ''' <summary>Whether the repos of a security type, symbol and settlement type are transferable.</summary>
+        Public Function GetRepoTransferable(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrSecurityType As String, _
+                                            ByVal pstrSymbol As String, ByVal pstrSettlementType As String) As String()
+            Return RepoValues(pintExchangeId, pintMarketId, REPO_TRANSFERABLE, pstrSecurityType, pstrSymbol, pstrSettlementType)
+        End Function
+
+        ''' <summary>The tenures of the repos chosen so far.</summary>
+        Public Function GetRepoTenure(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrSecurityType As String, _
+                                      ByVal pstrSymbol As String, ByVal pstrSettlementType As String, ByVal pstrTransferable As String) As String()
+            Return RepoValues(pintExchangeId, pintMarketId, REPO_TENURE, pstrSecurityType, pstrSymbol, pstrSettlementType, pstrTransferable)
+        End Function
+
+        ''' <summary>The shown maturity (expiry) dates of the repos chosen so far, earliest first.</summary>
+        Public Function GetRepoExpiryDates(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrSecurityType As String, _
+                                           ByVal pstrSymbol As String, ByVal pstrSettlementType As String, ByVal pstrTransferable As String, _
+                                           ByVal pstrTenure As String) As String()
+            Return RepoValues(pintExchangeId, pintMarketId, Nothing, pstrSecurityType, pstrSymbol, pstrSettlementType, pstrTransferable, pstrTenure)
+        End Function
+
+        ''' <summary>
+        ''' The distinct values of one repo column (Nothing: the shown expiry date) among the
+        ''' contracts of the given security type, symbol, settlement type, transferability and
+        ''' tenure, as many of them as are given.
+        ''' </summary>
+        Private Function RepoValues(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrColumn As String, _
+                                    ByVal ParamArray pstrChosen() As String) As String()
+            Dim lobjFields As MyContractFieldName = Fields(pintExchangeId, pintMarketId)
+            If lobjFields Is Nothing Then Return New String() {}
+            Dim lstrColumns() As String = {REPO_SECURITY_TYPE, lobjFields.Symbol, REPO_SETTLEMENT_TYPE, REPO_TRANSFERABLE, REPO_TENURE}
+            Dim lobjConditions As New List(Of Object)
+            For lintIndex As Integer = 0 To pstrChosen.Length - 1
+                lobjConditions.Add(lstrColumns(lintIndex))
+                lobjConditions.Add(NullIfEmpty(pstrChosen(lintIndex)))
+            Next
+            If pstrColumn Is Nothing Then
+                Return Distinct(pintExchangeId, pintMarketId, lobjFields.DisplayExpiryDate, lobjFields.ExpiryDate, lobjConditions.ToArray)
+            End If
+            Return Distinct(pintExchangeId, pintMarketId, pstrColumn, pstrColumn, lobjConditions.ToArray)
+        End Function
+
+#End Region
+
     End Class
 End Namespace

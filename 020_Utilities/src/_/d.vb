@@ -1,8 +1,8 @@
 ' Stand-in for the string table a.d, whose data and decoder are missing: each member returns a
 ' fixed placeholder made from its own name, the same on every call (see the project's rules on
-' hidden strings). Only EntryTable reads it.
+' hidden strings). EntryTable and the search control (033) read it.
 Namespace Global.a
-    Friend NotInheritable Class d
+    Public NotInheritable Class d
         Friend Shared Function 폹() As String
             Return "d.폹"
         End Function
@@ -1349,6 +1349,9 @@ Namespace Global.a
         End Function
         Friend Shared Function 푷() As String
             Return "d.푷"
+        End Function
+        Public Shared Function 먼() As String
+            Return "d.먼"
         End Function
     End Class
 End Namespace

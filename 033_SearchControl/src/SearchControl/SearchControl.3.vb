@@ -41,6 +41,7 @@ Namespace SearchControl
             MyBase.New()
 
             InitializeComponent()
+            InitializeSearchFields()
 
         End Sub
 

@@ -445,15 +445,15 @@ Partial Public Class SearchControl
 
         ' This runs after the segment combo is filled, so the dependent fields match the initial
         ' segment.
-        cmbSegment_SelectedIndexChanged()
+        cmbSeries_SelectedIndexChanged(Nothing, Nothing)
 
         ' These handlers are attached last, so the setup steps above do not fire them. Later calls
         ' such as RefreshControls do.
-        AddHandler cmbInstrumentType.SelectedIndexChanged, AddressOf cmbInstrumentType_SelectedIndexChanged
-        AddHandler cmbInstrumentName.SelectedIndexChanged, AddressOf cmbInstrumentName_SelectedIndexChanged
-        AddHandler cmbScriptExchange.SelectedIndexChanged, AddressOf cmbScriptExchange_SelectedIndexChanged
-        AddHandler cmbScriptMarket.SelectedIndexChanged, AddressOf cmbScriptMarket_SelectedIndexChanged
-        AddHandler cmbScriptSegment.SelectedIndexChanged, AddressOf cmbScriptSegment_SelectedIndexChanged
+        AddHandler cmbInstrumentType.SelectedIndexChanged, AddressOf LostFocus_InstrumentName
+        AddHandler cmbInstrumentName.SelectedIndexChanged, AddressOf LostFocus_InstrumentName
+        AddHandler cmbScriptExchange.SelectedIndexChanged, AddressOf cmbExchanges_SelectedIndexChanged
+        AddHandler cmbScriptMarket.SelectedIndexChanged, AddressOf cmbMainMarkets_SelectedIndexChanged
+        AddHandler cmbScriptSegment.SelectedIndexChanged, AddressOf cmbMarkets_SelectedIndexChanged
 
     End Sub
 
@@ -532,7 +532,7 @@ Partial Public Class SearchControl
         txtId.ResetText()
         rbGroup.Checked = True
         BackOffice.SetTxtBackOfficeId = ALL_ENTRY
-        pnlExpiryDate.ExpiryDate = ALL_ENTRY
+        ctlExpiryDateControl.ExpiryDate = ALL_ENTRY
 
         If cmbInstrumentType.Items.Count > 0 Then
             cmbInstrumentType.SelectedIndex = 0
@@ -722,11 +722,11 @@ Partial Public Class SearchControl
     ReadOnly Property SelectedLongExpiryDate() As Long
         Get
             If Not mobjUtilityEMS Is Nothing AndAlso Not mobjScript Is Nothing Then
-                If pnlExpiryDate.ExpiryDate.Trim.Length > 0 Then
+                If ctlExpiryDateControl.ExpiryDate.Trim.Length > 0 Then
                     ' Returns 0 when the utilities are missing or the expiry text is blank.
                     ' Otherwise the displayed date is converted for the current exchange and
                     ' market.
-                    Return CType(mobjScript.GetLongExpiryDateForScript(mobjUtilityEMS.GetExchangeId(cmbExchange.Text), pnlExpiryDate.ExpiryDate(), mobjUtilityEMS.GetMarketId(cmbMarket.Text)), Long)
+                    Return CType(mobjScript.GetLongExpiryDateForScript(mobjUtilityEMS.GetExchangeId(cmbExchange.Text), ctlExpiryDateControl.ExpiryDate(), mobjUtilityEMS.GetMarketId(cmbMarket.Text)), Long)
                 End If
             End If
             Return 0
@@ -746,10 +746,10 @@ Partial Public Class SearchControl
 
     Property SelectedDisplayExpiryDate() As String
         Get
-            Return pnlExpiryDate.ExpiryDate
+            Return ctlExpiryDateControl.ExpiryDate
         End Get
         Set(ByVal Value As String)
-            pnlExpiryDate.ExpiryDate = Value
+            ctlExpiryDateControl.ExpiryDate = Value
         End Set
     End Property
 

@@ -245,7 +245,7 @@ Namespace SearchControl
         ''' </summary>
         ''' <remarks></remarks>
         Public Sub PopulateSLBSymbol()
-            SyncLock (_lock)
+            SyncLock (objLock)
                 Dim strSelMarketId As String = m_clsUtilsEMS.GetMarketId(cmbMainMarkets.Text)
                 cmbSymbol.Choices = m_clsUtilsScript.GetScriptSymbols(CInt(m_clsUtilsEMS.GetExchangeId(cmbExchanges.Text)), CInt(strSelMarketId), SearchStrings.GetEmptyStr, SearchStrings.GetEmptyStr, False, False, SearchStrings.GetEmptyStr, SearchStrings.GetEmptyStr)
             End SyncLock

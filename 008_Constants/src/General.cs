@@ -1190,5 +1190,31 @@ namespace Constants
             Default,
             Custom,
         }
+
+        /// <summary>
+        /// The multi-leg market watch's cells (027 MWRef, MWRow): the text of a cell with nothing
+        /// to show, the instrument-type parts that mark options (implied volatility worked out)
+        /// and currency contracts, the separator of a leg's token/exchange/market key (the same
+        /// as the market watch's key separator), the broadcast's field separator, and log texts.
+        /// </summary>
+        public const String CALC_EMPTY_CELLS = "-";
+        public const String BFO_EXCH = "OPT";
+        public const String CDS_EXCH = "CUR";
+        public const String DATA_DELIMITER = "/";
+        public const String FIELD_DELIMITER = "|";
+        public const String ERROR_AT_ROW_CONSTRUCTION = " (while making a market watch row)";
+        public const String LOG_ERROR_MW = "Market watch: ";
+        public const String LOG_IV_CALCULATION_ERROR = "Implied volatility not worked out: ";
+        public const String LOG_SOCKET_EXCEPTION_MSG = "Broadcast not read: ";
+    }
+
+    /// <summary>
+    /// The codes of the broadcasts, the text before a broadcast's first separator: a contract's
+    /// market watch fields, and its open interest.
+    /// </summary>
+    public static class MessageIdentifiers
+    {
+        public const String MESSAGE_MARKET_WATCH_TEXT = "61";
+        public const String MESSAGE_OPEN_INTEREST_TEXT = "70";
     }
 }

@@ -3,6 +3,7 @@ Option Explicit On
 
 Imports System.Threading
 Imports Infrastructure
+Imports Constants
 ''' <summary>
 ''' Holds one instrument's latest market-watch cells, indexed by broadcast field position, and
 ''' tracks whether each cell went up, down or stayed the same on the last update.
@@ -189,7 +190,7 @@ Public Class MWRef
             ' Field 0 selects the message kind. Other kinds change no cell but still go through
             ' the state scan at the end.
             Select Case lstrNewBroadCast(0)
-                Case Constants.MessageIdentifiers.MESSAGE_MARKET_WATCH_TEXT
+                Case Global.Constants.MessageIdentifiers.MESSAGE_MARKET_WATCH_TEXT
 
                     For lintIndex = 0 To CType(lintMinLengyh - 1, Int16)
 
@@ -369,7 +370,7 @@ Public Class MWRef
                             ' Runs after the value above was stored, so for MCX it overrides it.
                             ' In fields 8, 11, 14 and 21–26, a value of -0.2 × 10^8 = -20,000,000
                             ' is shown as 0.
-                            If lstrExch <> General.CALC_EMPTY_CELLS AndAlso lstrExch = Constants.General.EX_MCX_VALUE Then
+                            If lstrExch <> General.CALC_EMPTY_CELLS AndAlso lstrExch = Global.Constants.General.EX_MCX_VALUE Then
                                 Select Case lintIndex
                                     Case 8, 11, 22, 21, 23, 24, 26, 25, 14
                                         If (lstrNewBroadCast(lintIndex).Trim.Length <> 0) Then
@@ -414,7 +415,7 @@ Public Class MWRef
                             End If
                         End If
                     Next
-                Case Constants.MessageIdentifiers.MESSAGE_OPEN_INTEREST_TEXT
+                Case Global.Constants.MessageIdentifiers.MESSAGE_OPEN_INTEREST_TEXT
                     ' Fields 5, 6 and 7 go to cells 34, 55 and 56. Any later field reuses the last
                     ' mapped cell.
                     For lintCntr = 5 To lstrNewBroadCast.Length - 1

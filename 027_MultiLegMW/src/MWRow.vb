@@ -3,6 +3,7 @@ Option Explicit On
 
 Imports GUI.Utility
 Imports Utilities
+Imports Constants
 ''' <summary>
 ''' One screen row built from several legs. For each leg it keeps the id, token, row state and a
 ''' Token, Exchange, Market key.
@@ -165,7 +166,7 @@ Public Class MWRow
             'get whole object from mwref 
             With objColumn
 
-                Dim MWDataArray() As MultiLegMW.MWData
+                Dim MWDataArray() As Global.MultiLegMW.MWData
                 MWDataArray = pobjMWRef.MWDataArray
                 If Not mobjRowDataHash.Contains(pintLegId & ColumnConstants.COMPOSITE_KEY_DELIMITER & objColumn.Name) Then
                     ' Stores the MWData object itself, so changes setAttributes makes to that

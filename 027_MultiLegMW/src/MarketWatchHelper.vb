@@ -387,9 +387,8 @@ Public Class MarketWatchHelper
     ''' filled and, when lblnDoPaint is set, painted and sorted, in that order.
     ''' </summary>
     Public Sub New(ByVal lstrResponse As String, ByRef pctlMarketWatchControl As MultiLegMW, Optional ByVal lblnDoPaint As Boolean = True)
-        If lstrResponse Is Nothing Then
-            Me.mctlMWControl = pctlMarketWatchControl
-        Else
+        Me.mctlMWControl = pctlMarketWatchControl
+        If lstrResponse IsNot Nothing Then
             'Create a record set
             mobjRecordHelper = Nothing
             mobjRecordHelper = New RecordSplitter.RecordHelper(lstrResponse)
@@ -468,6 +467,7 @@ Public Class MarketWatchHelper
 
             'Fill MarketWatch header attributes
             Call FILL_MarketWatchHeaderAttributes(lintRecordPointer)
+            Call FILL_HeaderColumns(lintRecordPointer)
 
             'Read Detail Data
             If Me.mobjRecordHelper.numberOfRecords > lintRecordPointer Then
@@ -477,7 +477,10 @@ Public Class MarketWatchHelper
 
             If Me.mobjRecordHelper.numberOfRecords > lintRecordPointer Then
 
+                mctlMWControl.MW_Rows_Array = Nothing
                 FillOneRow(lintRecordPointer)
+
+                FillRows()
 
                 FILL_HeaderColumns_SearchColumns_FormulaColumns()
 
@@ -571,6 +574,7 @@ Public Class MarketWatchHelper
                 End If
                 pintRecordPointer += 1
             Next
+            mctlMWControl.MW_Columns_Array = larrColumns
 
             Return True
         Catch ex As Exception
@@ -587,7 +591,7 @@ Public Class MarketWatchHelper
         ' Reads the row count from field 2 of the current record and clips it to the records that
         ' remain. For example, 8 rows announced with 5 records left gives 5 rows. Returns the keys
         ' of all legs of the rows read, joined by commas.
-        Dim mobjMWRows() As MWRow
+        Dim mobjMWRows() As MWRow = mctlMWControl.MW_Rows_Array
         Try
 
             Dim intNumberOfColumns As Int16 = Me.mobjRecordHelper.getField(pintRecordpointer, 2)
@@ -634,6 +638,7 @@ Public Class MarketWatchHelper
 
             ' The row count is the array length even when the loop stops early on missing records.
             mintRowCount = mobjMWRows.Length
+            mctlMWControl.MW_Rows_Array = mobjMWRows
 
             Return strResponse
         Catch ex As Exception
@@ -884,10 +889,10 @@ Public Class MarketWatchHelper
                         old_dbl = CDbl(CDbl(lobjMWData.Value).ToString(GetDictionaryValueByKey(keys.KEY_DECIMAL_FORMAT)))
                     End If
 
-                    ' When the row's key text contains the slash separator, the formula cell is
-                    ' shown blank and read-only. Otherwise its state becomes up, down or no
-                    ' change.
-                    If mctlMWControl.GetKeys(lintLegId, -1).IndexOf(GetDictionaryValueByKey(keys.KEY_SLASH)) = -1 Then
+                    ' A row of contracts (keys token/exchange/market) gets the formula's value and
+                    ' its state up, down or no change. A combination contract's row, whose key is
+                    ' not of that form, shows the formula cell blank and read-only.
+                    If mctlMWControl.GetKeys(lintLegId, -1).IndexOf(GetDictionaryValueByKey(keys.KEY_SLASH)) <> -1 Then
                         If CDbl(lstrValue) > old_dbl Then
                             lobjMWData.State = GridConstants.CellState.CELL_STATE_UP
                             lobjMWData.Value = lstrValue
@@ -1029,7 +1034,7 @@ Public Class MarketWatchHelper
                                                                       larlKeys.Add(GetDictionaryValueByKey(keys.KEY_EMPTYSTRING))
                                                                       larlValues.Add(GetDictionaryValueByKey(keys.KEY_EMPTYSTRING))
 
-                                                                      Dim strURl As String = Constants.MarketwatchConstants.URL_DELETE_ARBITRAGE_MARKET_WATCH_TOKENS
+                                                                      Dim strURl As String = Global.Constants.MarketwatchConstants.URL_DELETE_ARBITRAGE_MARKET_WATCH_TOKENS
 
                                                                       Dim strKeysForSocketThroughHttp() As String = CType(larlKeys.ToArray(GetType(String)), String())
                                                                       Dim strValuesForSocketThroughHttp() As String = CType(larlValues.ToArray(GetType(String)), String())

@@ -476,33 +476,33 @@ Class frmFormulaBuilder
 
                     Dim richValues(9) As String
 
-                    strFields(0) = Constants.UserConstants.PARAMUSERBACKOFFICEID
+                    strFields(0) = Global.Constants.UserConstants.PARAMUSERBACKOFFICEID
                     richValues(0) = BackOffice1.SubUserBackOfficeId
 
-                    strFields(1) = Constants.Formula.f_Name
+                    strFields(1) = Global.Constants.Formula.f_Name
                     richValues(1) = txtFormulaName.Text
 
-                    strFields(6) = Constants.Formula.f_Field3
+                    strFields(6) = Global.Constants.Formula.f_Field3
                     ' Both texts are URL-encoded because operators and brackets would otherwise be
                     ' read as query syntax.
                     richValues(6) = HttpUtility.UrlEncode(txtFormula.Text)
 
-                    strFields(2) = Constants.Formula.f_FormuLa
+                    strFields(2) = Global.Constants.Formula.f_FormuLa
                     richValues(2) = HttpUtility.UrlEncode(strFormula)
 
-                    strFields(3) = Constants.Formula.f_NoofleGs
+                    strFields(3) = Global.Constants.Formula.f_NoofleGs
                     richValues(3) = CStr(IntNoOfLeg + 1)
 
                     Dim strUrl As String
                     If intFormulaID = -1 Then
-                        strUrl = Constants.UserConstants.URL_ADD_Formula
+                        strUrl = Global.Constants.UserConstants.URL_ADD_Formula
                     Else
-                        strUrl = Constants.UserConstants.URL_EDIT_FORMULA
+                        strUrl = Global.Constants.UserConstants.URL_EDIT_FORMULA
 
-                        strFields(4) = Constants.Formula.f_RowState
+                        strFields(4) = Global.Constants.Formula.f_RowState
                         richValues(4) = CStr(intRowState)
 
-                        strFields(5) = Constants.Formula.f_Id
+                        strFields(5) = Global.Constants.Formula.f_Id
                         richValues(5) = CStr(intFormulaID)
                     End If
 
@@ -561,10 +561,10 @@ Class frmFormulaBuilder
             Dim strFields(4) As String
             Dim richValues(4) As String
 
-            strFields(0) = Constants.Formula.f_Id
+            strFields(0) = Global.Constants.Formula.f_Id
             richValues(0) = CStr(intFormulaID)
 
-            strResponse = objDataForStocks.GetDataFromServer(Constants.UserConstants.URL_PRE_EDIT_Formula, strFields, richValues, False, Nothing)
+            strResponse = objDataForStocks.GetDataFromServer(Global.Constants.UserConstants.URL_PRE_EDIT_Formula, strFields, richValues, False, Nothing)
             Dim objRecords As New RecordSplitter.RecordHelper(strResponse)
 
 

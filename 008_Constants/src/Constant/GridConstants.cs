@@ -80,14 +80,18 @@ namespace Constant
         }
 
         /// <summary>
-        /// The values start at 1, so default(SortType) is 0, which is not a named member. Code that
-        /// switches on this enum needs a fallback for 0.
+        /// The price grid's sorts start at 1; the multi-leg market watch reads 0 as no sort.
         /// </summary>
         public enum SortType
         {
             NoSort = 0x1,
             FixedPeriodBased = 0x2,
-            OnEveryTick = 0x3
+            OnEveryTick = 0x3,
+            // the multi-leg market watch's sorts (027 MarketWatchHelper): none, on a column at a
+            // fixed interval, and no sort but the rows refreshed at an interval
+            NONE = 0x0,
+            CUSTOM_SORT = 0x2,
+            NO_SORT_UPDATE_ON_INTERVAL = 0x4
         }
 
         /// <summary>

@@ -1,13 +1,13 @@
 namespace CommonFrontEnd
 {
     /// <summary>
-    /// Constants of InstitutionParentSplitInstructionViewModel, InstitutionInstructionListAcknowledgeViewModel, MemoryManager and others.
+    /// The front end's shared constants, grouped by the file that first uses them.
     /// </summary>
     public class Constants
     {
         // Validations
-        public const string STRING_BUY = "STRING_BUY";
-        public const string STRING_SELL = "STRING_SELL";
+        public const string STRING_BUY = "BUY";
+        public const string STRING_SELL = "SELL";
         public const string NEW = "NEW";
         public const string MODIFY = "MODIFY";
         public const string CANCEL = "CANCEL";
@@ -113,7 +113,7 @@ namespace CommonFrontEnd
         public const string SELLER_ROLE = "seller_role";
         public const string TRADER_ROLE = "trader_role";
         public const string DISPLAY_SPLIT_CHARACTER = "DISPLAY_SPLIT_CHARACTER";
-        public const string MODULE_ID_112 = "MODULE_ID_112";
+        public const int MODULE_ID_112 = 112;
         // AdmDealerPasswordResetVM
         public const string VisibilityVisible = "Visible";
         public const string VisibilityHidden = "Hidden";
@@ -322,22 +322,22 @@ namespace CommonFrontEnd
         public const string Settings = "Settings";
         public const string TouchlineHideshowSettingLogoutFlagStatus = "TouchlineHideshowSettingLogoutFlagStatus";
         // BasketOrderEntryVM
-        public const string strSell = "strSell";
-        public const string strBuy = "strBuy";
+        public const string strSell = "SELL";
+        public const string strBuy = "BUY";
         public const string strEmpty = "";
         public const string marketProtection = "marketProtection";
         public const string MpCode = "MpCode";
         public const string Percentage = "Percentage";
         public const string LightWarningValidation = "Light warning validation";
         public const string InformationValidation = "Information validation";
-        public const string strBskValidate = "strBskValidate";
-        public const string strQuery = "strQuery";
+        public const string strBskValidate = "BskValidate";
+        public const string strQuery = "Query";
         public const string SelectedOption = "Selected option";
         public const string Proprietary = "Proprietary";
         public const string Individual = "Individual";
         public const string Special = "Special";
         public const string Instutional = "Inst uti on al";
-        public const string strComma = "strComma";
+        public const string strComma = ",";
         // OddLotOrderEntryVM
         public const string PART_EditableTextBox = "PART editable box";
         public const string cbxClientID = "cbxClientID";
@@ -346,8 +346,8 @@ namespace CommonFrontEnd
         public const string DASH = "-";
         public const string ColorGreen = "ColorGreen";
         public const string ColorBlue = "ColorBlue";
-        public const string TrueString = "TrueString";
-        public const string FalseString = "FalseString";
+        public const string TrueString = "True";
+        public const string FalseString = "False";
         public const string ScripCodeLBlank = "Scrip code L blank";
         public const string AppSection = "AppSection";
         public const string AllowToUpdateClientProfiling = "AllowToUpdateClientProfiling";
@@ -362,7 +362,7 @@ namespace CommonFrontEnd
         public const string Alert = "Alert";
         public const string OrderFromGrab = "OrderFromGrab";
         public const string OddLotpriceval = "Odd lot price val";
-        public const string strOrderModel = "strOrderModel";
+        public const string strOrderModel = "OrderModel";
         public const string UpKeyValueChange = "Up key value change";
         public const string DownKeyValueChange = "Down key value change";
         public const string GrossLimit = "Gross limit";
@@ -611,18 +611,18 @@ namespace CommonFrontEnd
         }
         public static class QueryConstants
         {
-            public const string CloseBracket = ")";
+            public const string CloseBracket = "')";
             public const string LinkName = "LinkName";
-            public const string SingleCloseBracket = ")";
-            public const string ProfileSettingQueryForObsProfiling = "Profile setting query for obs profiling";
-            public const string DeleteAllRecordsFromTempTable = "Delete all records from temp table";
-            public const string ProfileSettingQueryForObsProfiling1 = "Profile setting query for obs profiling 1";
-            public const string ReturnedStopLossScreenName = "ReturnedStopLossScreenName";
-            public const string ReturnedStopLossCoumnName = "ReturnedStopLossCoumnName";
-            public const string SelectActiveRowFrmThBGrid = "Select active row frm th B grid";
-            public const string GetDefaultValues = "GetDefaultValues";
-            public const string OrderBy = "OrderBy";
-            public const string SelectColProfileFrmTbProfileSettings = "Select col profile frm tb profile settings";
+            public const string SingleCloseBracket = "','";
+            public const string ProfileSettingQueryForObsProfiling = "INSERT INTO ColumnProfile (ScreenName, ColumnName, ProfileName, ColPriority, DefaultProfile, Width) VALUES ('";
+            public const string DeleteAllRecordsFromTempTable = "DELETE FROM ColumnProfile WHERE ProfileName = '";
+            public const string ProfileSettingQueryForObsProfiling1 = "INSERT INTO ColumnProfile (ScreenName, ColumnName, ProfileName, ColPriority, DefaultProfile, Width) VALUES ('";
+            public const string ReturnedStopLossScreenName = "ScreenName";
+            public const string ReturnedStopLossCoumnName = "ColumnName";
+            public const string SelectActiveRowFrmThBGrid = "SELECT * FROM ColumnProfile WHERE DefaultProfile = 1 ORDER BY ColPriority";
+            public const string GetDefaultValues = "SELECT * FROM ColumnProfile WHERE DefaultProfile = 1 ORDER BY ColPriority";
+            public const string OrderBy = "' ORDER BY ColPriority";
+            public const string SelectColProfileFrmTbProfileSettings = "SELECT * FROM ColumnProfile WHERE ProfileName = '";
         }
         public static class Messages
         {

@@ -132,12 +132,12 @@ namespace CommonFrontEnd.SharedMemories
     }
 
     /// <summary>
-    /// The ConnectionType values that MasterSharedMemory uses.
+    /// Constants of MasterSharedMemory.
     /// </summary>
-    public enum ConnectionType
+    public static class ConnectionType
     {
-        Master,
-        ApplicationAuthentication
+        public const int Master = 1;
+        public const int ApplicationAuthentication = 2;
     }
 
     /// <summary>
@@ -188,7 +188,7 @@ namespace CommonFrontEnd.SharedMemories
     /// </summary>
     public static class EQConstants
     {
-        public const string GetCorporateActions = "GetCorporateActions";
+        public const string GetCorporateActions = "SELECT * FROM CorporateAction";
         public const string ScripCode = "ScripCode";
         public const string BookClosureFrom = "BookClosureFrom";
         public const string BookClosureTo = "BookClosureTo";
@@ -203,8 +203,8 @@ namespace CommonFrontEnd.SharedMemories
         public const string NdStartDate = "NdStartDate";
         public const string NDEndDate = "NDEndDate";
         public const string NdOrNDAndExFlag = "NdOrNDAndExFlag";
-        public const string LoadMasterCurrency = "LoadMasterCurrency";
-        public const string LoadMasterDerivative = "LoadMasterDerivative";
+        public const string LoadMasterCurrency = "SELECT * FROM CurrencyMaster";
+        public const string LoadMasterDerivative = "SELECT * FROM DerivativeMaster";
         public const string ContractTokenNum = "ContractTokenNum";
         public const string ContractTokenNum_Leg1 = "ContractTokenNum_Leg1";
         public const string ContractTokenNum_Leg2 = "ContractTokenNum_Leg2";
@@ -213,7 +213,7 @@ namespace CommonFrontEnd.SharedMemories
         public const string NoofLegsinStrategy = "NoofLegsinStrategy";
         public const string Eligibility = "Eligibility";
         public const string ComplexInstrumentType = "ComplexInstrumentType";
-        public const string LoadGroupWiseLimits = "Load group wise limits";
+        public const string LoadGroupWiseLimits = "SELECT * FROM GroupWiseLimits";
         public const string GroupName = "GroupName";
     }
 
@@ -320,7 +320,7 @@ namespace CommonFrontEnd.SharedMemories
     /// </summary>
     public static class SocketID
     {
-        public const string Online_Order_Socket = "Online_Order_Socket";
+        public const int Online_Order_Socket = 1;
     }
 
     /// <summary>
@@ -328,8 +328,8 @@ namespace CommonFrontEnd.SharedMemories
     /// </summary>
     public static class TerminalConfiguration
     {
-        public const string PrimaryExtranetIP = "PrimaryExtranetIP";
-        public const string SecondaryExtranetIP = "SecondaryExtranetIP";
+        public const string PrimaryExtranetIP = "127.0.0.1";
+        public const string SecondaryExtranetIP = "127.0.0.1";
     }
 
     /// <summary>
@@ -360,7 +360,7 @@ namespace CommonFrontEnd.SharedMemories
     /// </summary>
     public static class TradexTALRELIAData
     {
-        public const string DB_SYSCON = "DB_SYSCON";
+        public const int DB_SYSCON = 1;
     }
 
     /// <summary>

@@ -1,7 +1,7 @@
 namespace CommonFrontEnd
 {
     /// <summary>
-    /// Constants of AlertCatcherSettingVM, InstructionReportViewModel, SplitPriceBulkChangeVM and others.
+    /// The resource texts of the front end (Resources) and the constants that the sensex graph reads under this name.
     /// </summary>
     public static class Properties
     {
@@ -9,25 +9,25 @@ namespace CommonFrontEnd
         public const string strsensexGraphTitle = "SensexGraphTitle";
         public const string strisManualScroll = "IsManualScroll";
         public const string strSensexTitle = "Sensex title";
-        public const string strBarGraph = "strBarGraph";
-        public const string strSeperator = "strSeperator";
-        public const string strContinuousGraph = "strContinuousGraph";
-        public const string strAreaGraph = "strAreaGraph";
+        public const string strBarGraph = "BarGraph";
+        public const string strSeperator = "|";
+        public const string strContinuousGraph = "ContinuousGraph";
+        public const string strAreaGraph = "AreaGraph";
         public const string strTimeFormat = "HH:mm:ss";
-        public const string strIntOf2Bit = "strIntOf2Bit";
+        public const string strIntOf2Bit = "00";
         public const string strSeperatorForSensexTimeBrd = "Seperator for sensex time brd";
         public const string strTextType = "Type";
-        public const string strMinus = "strMinus";
+        public const string strMinus = "-";
         public const string strLTPFormat = "LTP format {0}";
-        public const string strFF00A7ED = "strFF00A7ED";
-        public const string strFFF12424 = "strFFF12424";
-        public const string strFFFC8E27 = "strFFFC8E27";
+        public const string strFF00A7ED = "FF00A7ED";
+        public const string strFFF12424 = "FFF12424";
+        public const string strFFFC8E27 = "FFFC8E27";
         public const string strNotepadDefaultExt = "Notepad default ext";
         public const string strNotepadFilter = "Notepad filter";
-        public const string strSensexTimeSeperator = "strSensexTimeSeperator";
-        public const string strSensexValueStrip = "strSensexValueStrip";
+        public const string strSensexTimeSeperator = "SensexTimeSeperator";
+        public const string strSensexValueStrip = "SensexValueStrip";
         public const string strSensexValueEndStrip = "Sensex value end strip";
-        public const string strSensexTimeStrip = "strSensexTimeStrip";
+        public const string strSensexTimeStrip = "SensexTimeStrip";
         public const string strFileSavedTo = "File saved to";
         public const string strSaveAsNotepad = "Save as notepad";
         public class Resources
@@ -118,13 +118,13 @@ namespace CommonFrontEnd
             public const string DefaultProfileName = "DefaultProfileName";
             public const string AlertCatcherWindowHighLow = "Alert catcher window high low";
             public const string DefaultProfileName_UserDB = "Default profile name user DB";
-            public const string ColumnName_UserDB = "umnName_UserDB";
-            public const string ScripCodeName_UserDB = "ScripCodeName_UserDB";
-            public const string ScripCodeName = "ScripCodeName";
-            public const string QueryFetchDefaultProfileForVQColumns = "Query fetch default profile for VQ columns";
-            public const string QueryFetchDefaultProfileForAC = "Query fetch default profile for AC";
-            public const string QueryFetchOtherProfileForAC = "Query fetch other profile for AC";
-            public const string OrderByScripCodeName = "Order by scrip code name";
+            public const string ColumnName_UserDB = "ColumnName";
+            public const string ScripCodeName_UserDB = "Width";
+            public const string ScripCodeName = "ColumnName";
+            public const string QueryFetchDefaultProfileForVQColumns = "SELECT * FROM ColumnProfile WHERE DefaultProfile = 1 ORDER BY ColPriority";
+            public const string QueryFetchDefaultProfileForAC = "SELECT * FROM ColumnProfile WHERE DefaultProfile = 1 ORDER BY ColPriority";
+            public const string QueryFetchOtherProfileForAC = "SELECT * FROM ColumnProfile WHERE ProfileName = '";
+            public const string OrderByScripCodeName = "' ORDER BY ColPriority";
             public const string NoProfileSelectedMsg = "No profile selected";
             public const string ProfileDef = "Profile def";
             public const string DuplicateProfile = "Duplicate profile";
@@ -132,17 +132,17 @@ namespace CommonFrontEnd
             public const string MessageBoxStandardMsg = "Box standard";
             public const string DelimParanthesis = "DelimParanthesis";
             public const string DelimSpace = "DelimSpace";
-            public const string UserDefActColProf2 = "User def act col prof2";
-            public const string QueryForUserDefActColProf1 = "Query for user def act col prof1";
-            public const string UserDefActColProf3 = "User def act col prof3";
+            public const string UserDefActColProf2 = "','";
+            public const string QueryForUserDefActColProf1 = "INSERT INTO ColumnProfile (ScreenName, ColumnName, ProfileName, ColPriority, DefaultProfile, Width) VALUES ('";
+            public const string UserDefActColProf3 = "')";
             public const string ColumnsProfileSuccess = "Columns profile success";
-            public const string QueryDeleteDuplicateProf = "Query delete duplicate prof";
-            public const string QueryDeleteDuplicateProfOuter = "Query delete duplicate prof outer";
-            public const string QueryForUserDefActColProfInsert = "Query for user def act col prof insert";
-            public const string QueryFetchDefaultProfileForHLColumns = "Query fetch default profile for HL columns";
-            public const string QueryFetchDefaultProfileForHL = "Query fetch default profile for HL";
-            public const string QueryFetchOtherProfileForHL = "Query fetch other profile for HL";
-            public const string QueryDeleteDuplicateProfHL = "Query delete duplicate prof HL";
+            public const string QueryDeleteDuplicateProf = "DELETE FROM ColumnProfile WHERE ProfileName = '";
+            public const string QueryDeleteDuplicateProfOuter = "'";
+            public const string QueryForUserDefActColProfInsert = "INSERT INTO ColumnProfile (ScreenName, ColumnName, ProfileName, ColPriority, DefaultProfile, Width) VALUES ('";
+            public const string QueryFetchDefaultProfileForHLColumns = "SELECT * FROM ColumnProfile WHERE DefaultProfile = 1 ORDER BY ColPriority";
+            public const string QueryFetchDefaultProfileForHL = "SELECT * FROM ColumnProfile WHERE DefaultProfile = 1 ORDER BY ColPriority";
+            public const string QueryFetchOtherProfileForHL = "SELECT * FROM ColumnProfile WHERE ProfileName = '";
+            public const string QueryDeleteDuplicateProfHL = "DELETE FROM ColumnProfile WHERE ProfileName = '";
             public const string DefaultFontTheme = "DefaultFontTheme";
             public const int DefaultFontSize = 1;
             public const string DefaultFontWeight = "DefaultFontWeight";
@@ -275,9 +275,9 @@ namespace CommonFrontEnd
             public const string SplitFullyTradedError = "Split fully traded error";
             // InstructionReportViewModel
             public const string RefreshWithoutGrouping = "RefreshWithoutGrouping";
-            public const string ColumnName = "umnName";
-            public const string width = "width";
-            public const string CPColumnName = "CPColumnName";
+            public const string ColumnName = "ColumnName";
+            public const string width = "Width";
+            public const string CPColumnName = "ColumnName";
             public const string ZERO = "0";
             public const string InstructionReportViewName = "Instruction report view name";
             public const string RSplit = "R split";
@@ -304,16 +304,16 @@ namespace CommonFrontEnd
             public const string Visibility = "Visibility";
             public const string CloseParen = "CloseParen";
             public const string BidParen = "BidParen";
-            public const string queryValue = "Query value";
-            public const string InserInColProfile = "Inser in col profile";
-            public const string QueryBreck = "Query breck";
+            public const string queryValue = "','";
+            public const string InserInColProfile = "INSERT INTO ColumnProfile (ScreenName, ColumnName, ProfileName, ColPriority, DefaultProfile, Width) VALUES ('";
+            public const string QueryBreck = "')";
             public const string AddedSuccessfully = "Added successfully";
-            public const string SQLDeletecolumnprofile = "SQL delete column profile";
-            public const string InserValueColProfile = "Inser value col profile";
-            public const string Select_ColProfilevalue = "Select col profile value";
+            public const string SQLDeletecolumnprofile = "DELETE FROM ColumnProfile WHERE ProfileName = '";
+            public const string InserValueColProfile = "INSERT INTO ColumnProfile (ScreenName, ColumnName, ProfileName, ColPriority, DefaultProfile, Width) VALUES ('";
+            public const string Select_ColProfilevalue = "SELECT * FROM ColumnProfile WHERE DefaultProfile = 1 ORDER BY ColPriority";
             public const string SelDefultColProfilevalue = "Sel de fu lt col profile value";
-            public const string SQLOrder = "SQLOrder";
-            public const string SQLCPCOLPROFILE = "Sql cp col profile";
+            public const string SQLOrder = "' ORDER BY ColPriority";
+            public const string SQLCPCOLPROFILE = "SELECT * FROM ColumnProfile WHERE ProfileName = '";
             // MainWindowVM
             public const string ThreadNameRoleAdminMktWatch = "Thread name role admin mkt watch";
             public const string TradeRequestCurrencySubsciptionDisplay = "Trade request currency sub scipt i on display";

@@ -436,8 +436,11 @@ Namespace UtilitiesHelper
             Return Distinct(pintExchangeId, pintMarketId, lobjFields.Name, lobjFields.Name, lobjFields.Symbol, NullIfEmpty(pstrSymbol))
         End Function
 
-        Public Function GetScriptRepoSymbols(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrOption As String) As String()
-            Return GetScriptSymbols(pintExchangeId, pintMarketId)
+        ''' <summary>The symbols of the repo contracts of one security type; an empty type takes all.</summary>
+        Public Function GetScriptRepoSymbols(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrSecurityType As String) As String()
+            Dim lobjFields As MyContractFieldName = Fields(pintExchangeId, pintMarketId)
+            If lobjFields Is Nothing Then Return New String() {}
+            Return Distinct(pintExchangeId, pintMarketId, lobjFields.Symbol, lobjFields.Symbol, REPO_SECURITY_TYPE, NullIfEmpty(pstrSecurityType))
         End Function
 
         Public Function GetScriptRepoSettlementTypes(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrOption As String) As String()

@@ -1,72 +1,55 @@
 using CommonFrontEnd.Controller;
 using CommonFrontEnd.Model;
-using CommonFrontEnd.Model.ETIMessageStructure;
 using CommonFrontEnd.Model.Order;
 using CommonFrontEnd.Model.Trade;
 
 namespace CommonFrontEnd.Processor
 {
     /// <summary>
-    /// Sends a request through the processor it is built with: the processor converts the screen's
-    /// request into its message, which goes to the order gateway (SenderController). The screens
-    /// name this under several names (RWException, ProcessContext, ExecuteMessageBroker,
-    /// TradeRequestProcessor, MsgProcessor, 싎) and call its send in several forms.
+    /// The request dispatcher (Business_Logic.RequestDispatcher) under the names and send calls
+    /// the screens use for it (ClientRequest.SendRequest, ProcessContext.ProcessImplication,
+    /// 싎.슥).
     /// </summary>
-    public class ClientRequest
+    internal class ClientRequest : Business_Logic.RequestDispatcher
     {
-        private readonly IRequestProcessor requestProcessor;
-        private readonly Order.IRequestProcessor queryProcessor;
-        private readonly Order.IOddLotRequestProcessor oddLotProcessor;
-        private readonly Trade.IRequestProcessor tradeProcessor;
-        private readonly Trade.IResponseProcessor tradeResponseProcessor;
+        public ClientRequest(IRequestProcessor processor) : base(processor) { }
 
-        public ClientRequest(IRequestProcessor processor) { requestProcessor = processor; }
+        public void SendRequest(BaseRequest request) => Dispatch(request);
 
-        public ClientRequest(Order.MemberQuery processor)
-        {
-            queryProcessor = processor;
-            oddLotProcessor = processor;
-        }
+        public void ProcessImplication(BaseRequest request) => Dispatch(request);
 
-        public ClientRequest(Order.IRequestProcessor processor) { queryProcessor = processor; }
+        public void 슥(BaseRequest request) => Dispatch(request);
+    }
+}
 
-        public ClientRequest(Trade.IRequestProcessor processor)
-        {
-            tradeProcessor = processor;
-            tradeResponseProcessor = processor as Trade.IResponseProcessor;
-        }
+namespace CommonFrontEnd.Processor.Trade
+{
+    /// <summary>Sends a trade request through its processor; the message number tells the reply which request it answers.</summary>
+    public class TradeRequestProcessor
+    {
+        private readonly IRequestProcessor processor;
 
-        public ClientRequest(Trade.BaseTradeProcessor processor) { tradeResponseProcessor = processor as Trade.IResponseProcessor; }
+        public TradeRequestProcessor(IRequestProcessor processor) { this.processor = processor; }
 
-        public int SendRequest(BaseRequest request) => SenderController.GetInstance.CheckAvailableMemory(requestProcessor.Convert(request));
-
-        public int ProcessRequest(BaseRequest request) => SendRequest(request);
-
-        public int ProcessImplication(BaseRequest request) => SendRequest(request);
-
-        public int 슥(BaseRequest request) => SendRequest(request);
-
-        public int SendRequest(BaseMemberQuery request) => SenderController.GetInstance.CheckAvailableMemory(queryProcessor.Convert(request));
-
-        public int MemberQueryBroker(BaseMemberQuery request) => SenderController.GetInstance.CheckAvailableMemory(oddLotProcessor.ConvertOddLot(request));
-
-        /// <summary>A trade request; the message number tells the reply which request it answers.</summary>
         public int ProcessRequest(BaseTradeRequest request, int messageType = 0)
         {
             SharedMemories.SIngletonClass.GETInstance.RequestedMessage = messageType;
-            return SenderController.GetInstance.CheckAvailableMemory(tradeProcessor.Convert(request));
+            return SenderController.GetInstance.CheckAvailableMemory(processor.Convert(request));
         }
-
-        /// <summary>Hands a trade message received to the processor.</summary>
-        public void ProcessMessage(EBaseTradeReply message) => tradeResponseProcessor.ProcessResponse(message);
     }
 }
 
 namespace CommonFrontEnd.Utility
 {
-    /// <summary>The market information query sender (Processor.ClientRequest) under its query name.</summary>
-    public class MemberQuery : Processor.ClientRequest
+    /// <summary>Sends a market information (member) query through its processor; the screens also call it ExecuteMessageBroker.</summary>
+    public class MemberQuery
     {
-        public MemberQuery(Processor.Order.MemberQuery processor) : base(processor) { }
+        private readonly Processor.Order.MemberQuery processor;
+
+        public MemberQuery(Processor.Order.MemberQuery processor) { this.processor = processor; }
+
+        public int SendRequest(BaseMemberQuery request) => SenderController.GetInstance.CheckAvailableMemory(processor.Convert(request));
+
+        public int MemberQueryBroker(BaseMemberQuery request) => SenderController.GetInstance.CheckAvailableMemory(processor.ConvertOddLot(request));
     }
 }

@@ -25,8 +25,6 @@ using System.Windows.Input;
 
 namespace CommonFrontEnd.SharedMemories
 {
-    // The request sender, Processor.ClientRequest, under another name.
-    using MsgProcessor = CommonFrontEnd.Processor.ClientRequest;
     // The login session (MarketWatch.Shared.SessionData) read under another name.
     using UtilityRoles = MarketWatch.Shared.SessionData;
     public static partial class MemoryManager

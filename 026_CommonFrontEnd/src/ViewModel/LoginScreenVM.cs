@@ -30,8 +30,6 @@ using CommonFrontEnd.Model.ETIMessageStructure;
 
 namespace CommonFrontEnd.ViewModel
 {
-    // The request sender, Processor.ClientRequest, under another name.
-    using RWException = CommonFrontEnd.Processor.ClientRequest;
     // The login session (MarketWatch.Shared.SessionData) read under another name.
     using Globals = MarketWatch.Shared.SessionData;
     /// <summary>

@@ -45,93 +45,93 @@ namespace CommonFrontEnd.ViewModel
 
         private void OnMenuCommandA(object parameter) => 슥();
 
-        private void OnOrderSlicing(object parameter) => OrderSlicing();
+        private void OrderSlicing(object parameter) => OrderSlicing();
 
-        private void OnTimeBasedSliceExecutionScreen(object parameter) => TimeBasedSliceExecutionScreen();
+        private void TimeBasedSlicingExecution(object parameter) => TimeBasedSliceExecutionScreen();
 
         #region OrderButton_Click
         /// <summary>
         /// Unlike most handlers here, this one passes a computed argument instead of null, so the
         /// buy window receives a value from b.wn at the moment the command fires.
         /// </summary>
-        private void OnOrderEntryBuyWindow(object parameter) => OrderEntryBuyWindow_Click(b.wn.슳싗());
+        private void OrderEntryBuyClick(object parameter) => OrderEntryBuyWindow_Click(b.wn.슳싗());
         #endregion
 
-        private void OnLoginScreen(object parameter) => LoginScreenClick(null);
+        private void TermsandConditions(object parameter) => LoginScreenClick(null);
 
-        private void OnOpenWebappsWindow(object parameter) => OpenWebappsWindow(null);
+        private void OpenWeb(object parameter) => OpenWebappsWindow(null);
 
-        private void OnOpenInterest(object parameter) => OpenInterestClick(null);
+        private void OpenInterestWindow(object parameter) => OpenInterestClick(null);
 
-        private void OnOpenVARPercetageWindow(object parameter) => OpenVARPercetageWindow(null);
+        private void OpenVARPercentage(object parameter) => OpenVARPercetageWindow(null);
 
         /// <summary>
         /// The argument 0 selects the default pending-order view. OnPendingOrderWindowType1 opens
         /// the same window with 1, so both commands share one implementation.
         /// </summary>
-        private void OnPendingOrderWindow(object parameter) => PendingOrderWindowClick(0);
+        private void OpenPendingOrderWindow(object parameter) => PendingOrderWindowClick(0);
 
-        private void OnReturnedOrderWindow(object parameter) => ReturnedOrderWindowClick(null);
+        private void OpenRejectedOrderWindow(object parameter) => ReturnedOrderWindowClick(null);
 
-        private void OnFullyExecutedOrderWindow(object parameter) => FullyExecutedOrderWindowClick(null);
+        private void OpenFulyExecutedOrder(object parameter) => FullyExecutedOrderWindowClick(null);
 
-        private void OnStopLossEntryWindow(object parameter) => StopLossEntryWindowClick(null);
+        private void OpenStopLossOrderWindow(object parameter) => StopLossEntryWindowClick(null);
 
-        private void OnRetStopLossOrderWindow(object parameter) => RetStopLossOrderWindowClick(null);
+        private void OpenRetStopLosOrderWindow(object parameter) => RetStopLossOrderWindowClick(null);
 
-        private void OnOpenNews(object parameter) => OpenNews(null);
+        private void OpenNewsWindow(object parameter) => OpenNews(null);
 
-        private void OnOpenScripHelpWindow(object parameter) => OpenScripHelpWindow(null);
+        private void ScripHelpClick(object parameter) => OpenScripHelpWindow(null);
 
-        private void OnOpenScripHelpInfoWindow(object parameter) => OpenScripHelpInfoWindow(null);
+        private void ScripInfoClick(object parameter) => OpenScripHelpInfoWindow(null);
 
-        private void OnOpenIndexDetails(object parameter) => OpenIndexDetails(null);
+        private void IndexDetailsClick(object parameter) => OpenIndexDetails(null);
 
-        private void OnOpenAllIndices(object parameter) => OpenAllIndices(null);
+        private void AllIndicsClick(object parameter) => OpenAllIndices(null);
 
-        private void OnOpenBulletin(object parameter) => OpenBulletin(null);
+        private void BulletinClick(object parameter) => OpenBulletin(null);
 
-        private void OnOpenSpeedtestlink(object parameter) => OpenSpeedtestlink(null);
+        private void OpentrlMenu(object parameter) => OpenSpeedtestlink(null);
 
-        private void OnOpenMenuMarketPicture(object parameter) => OpenMenuMarketPicture(null);
+        private void OpenMarketPicture(object parameter) => OpenMenuMarketPicture(null);
 
-        private void OnCorporateAction(object parameter) => CorporateAction_Click(null);
+        private void corporateAction(object parameter) => CorporateAction_Click(null);
 
-        private void OnOpenRBIReferanceRatedWindow(object parameter) => OpenRBIReferanceRatedWindow(null);
+        private void OpenRbiReference(object parameter) => OpenRBIReferanceRatedWindow(null);
 
-        private void OnSettingChange(object parameter) => SettingChangeClick(null);
+        private void OpenSettings(object parameter) => SettingChangeClick(null);
 
-        private void OnMenuFunctionKeys(object parameter) => MenuFunctionKeysClick(null);
+        private void OpenMenuFunctionKeys(object parameter) => MenuFunctionKeysClick(null);
 
-        private void OnMenuOrder(object parameter) => MenuOrderClick(null);
+        private void OpenMenuOrder(object parameter) => MenuOrderClick(null);
 
-        private void OnMenuOnlinePrint(object parameter) => MenuOnlinePrintClick(null);
+        private void OpenOnlinePrinting(object parameter) => MenuOnlinePrintClick(null);
 
-        private void OnMenuSessionBroadcast(object parameter) => MenuSessionBroadcastClick(null);
+        private void OpenSessionBroadcast(object parameter) => MenuSessionBroadcastClick(null);
 
-        private void OnMenuAlertCatcher(object parameter) => MenuAlertCatcherClick(null);
+        private void OpenAlertCatcher(object parameter) => MenuAlertCatcherClick(null);
 
-        private void OnMenuAlertCatcherSetting(object parameter) => MenuAlertCatcherSettingClick(null);
+        private void OpenAlertCatcherSettingView(object parameter) => MenuAlertCatcherSettingClick(null);
 
-        private void OnMenuGrabOddLot(object parameter) => MenuGrabOddLotClick(null);
+        private void OpenOddLotOrderView(object parameter) => MenuGrabOddLotClick(null);
 
-        private void OnMenuBasketEntry(object parameter) => MenuBasketEntryClick(null);
+        private void OpenBasketOrderView(object parameter) => MenuBasketEntryClick(null);
 
-        private void OnMenuMultiLegged(object parameter) => MenuMultiLeggedClick(null);
+        private void OpenMultiLegMarketWatch(object parameter) => MenuMultiLeggedClick(null);
 
-        private void OnMenuTimeandSale(object parameter) => MenuTimeandSaleClick(null);
+        private void OpenTimeandSalesView(object parameter) => MenuTimeandSaleClick(null);
 
-        private void OnMenuOptionCalc(object parameter) => MenuOptionCalcClick(null);
+        private void OpenOptionCalculator(object parameter) => MenuOptionCalcClick(null);
 
-        private void OnMenuAuctionPendingEntry(object parameter) => MenuAuctionPendingEntryClick(null);
+        private void OpenMenuAuctionPending(object parameter) => MenuAuctionPendingEntryClick(null);
 
-        private void OnMenuAuctionOfferEntry1(object parameter) => MenuAuctionOfferEntry1Click(null);
+        private void OpenAuctionOfferEntry(object parameter) => MenuAuctionOfferEntry1Click(null);
 
-        private void OnMenuAuctionDetails(object parameter) => MenuAuctionDetailsClick(null);
+        private void OpenAuctionWindow(object parameter) => MenuAuctionDetailsClick(null);
 
-        private void OnMenuAuctionTouchLine(object parameter) => MenuAuctionTouchLineClick(null);
+        private void OpenAuctionTouchLineWindow(object parameter) => MenuAuctionTouchLineClick(null);
 
-        private void OnMenuAuctionBatchEntry(object parameter) => MenuAuctionBatchEntryClick(null);
+        private void OpenMenuAuctionBatch(object parameter) => MenuAuctionBatchEntryClick(null);
 
         private void OnMenuBowParticipantUser(object parameter) => MenuBowParticipantUser(null);
 
@@ -141,84 +141,84 @@ namespace CommonFrontEnd.ViewModel
 
         private void OnMenuScripHelpComm(object parameter) => MenuScripHelpCommClickClick(null);
 
-        private void OnMenuAuctionTrade(object parameter) => MenuAuctionTradeClick(null);
+        private void OpenAuctionTrdWindow(object parameter) => MenuAuctionTradeClick(null);
 
-        private void OnMenuBasketProfiling(object parameter) => MenuBasketProfilingClick(null);
+        private void OpenMenuBasketProfilingWindow(object parameter) => MenuBasketProfilingClick(null);
 
-        private void OnMenuOptionChain(object parameter) => MenuOptionChainClick(null);
+        private void OpenOptionChainWindow(object parameter) => MenuOptionChainClick(null);
 
         /// <summary>
         /// This shares PendingOrderWindowClick with OnPendingOrderWindow and differs only by the
         /// type argument 1.
         /// </summary>
-        private void OnPendingOrderWindowType1(object parameter) => PendingOrderWindowClick(1);
+        private void OpenOrderDeleteClick(object parameter) => PendingOrderWindowClick(1);
 
-        private void OnMenuQuoteEntry(object parameter) => MenuQuoteEntryClick(null);
+        private void QuoteEntryone(object parameter) => MenuQuoteEntryClick(null);
 
-        private void OnMenuEmail(object parameter) => MenuEmailClick(null);
+        private void OpenEmailWindow(object parameter) => MenuEmailClick(null);
 
         /// <summary>
         /// The cast to HotKey is needed so overload resolution picks the HotKey overload of 슥
         /// rather than the parameterless one used by OnMenuCommandA.
         /// </summary>
-        private void OnHotKeyCommand(object parameter) => 슥((HotKey)null);
+        private void OpenThemeWindow(object parameter) => MenuWatchEliteClick(null);
 
-        private void OnMenuColumn(object parameter) => MenuColumnClick(null);
+        private void OpenColumnWindow(object parameter) => MenuColumnClick(null);
 
-        private void OnMenuColors(object parameter) => MenuColorsClick(null);
+        private void OpenColorsWindow(object parameter) => MenuColorsClick(null);
 
-        private void OnMenuProxysetting(object parameter) => MenuProxysettingClick(null);
+        private void OpenProxyWindow(object parameter) => MenuProxysettingClick(null);
 
         /// <summary>
         /// The cast to HotKey selects the overload of 싟 that takes a HotKey. A bare null could be
         /// ambiguous if more overloads exist.
         /// </summary>
-        private void OnHotKeyCommandAlt(object parameter) => 싟((HotKey)null);
+        private void OpenClientWindow(object parameter) => OpenFont(null);
 
-        private void OnMenuIPSettings(object parameter) => MenuIPSettingsClick(null);
+        private void OpenIPWindow(object parameter) => MenuIPSettingsClick(null);
 
-        private void OnOpenBatchOrderWindow(object parameter) => OpenBatchOrderWindow(null);
+        private void OpenMenuBatchOrders(object parameter) => OpenBatchOrderWindow(null);
 
-        private void OnOpenMarketReports(object parameter) => OpenMarketReports(null);
+        private void OpenMarketReportsView(object parameter) => OpenMarketReports(null);
 
-        private void OnOpenTrdEntitlementWindow(object parameter) => OpenTrdEntitlementWindow(null);
+        private void OpenTrdEntitlement(object parameter) => OpenTrdEntitlementWindow(null);
 
-        private void OnOpenTradeFeed(object parameter) => OpenTradeFeed();
+        private void DisplayFeed(object parameter) => OpenTradeFeed();
 
-        private void OnOpenAdminOTP(object parameter) => OpenAdminOTP(null);
+        private void DisplayAdminWindow(object parameter) => OpenAdminOTP(null);
 
-        private void OnSaveWorkspace(object parameter) => SaveWorkspace_Click(null);
+        private void RenvanixSaveWorkspaceClick(object parameter) => SaveWorkspace_Click(null);
 
-        private void OnBrokerLimit(object parameter) => BrokerLimitFun(null);
+        private void OpenBrokerLimit(object parameter) => BrokerLimitFun(null);
 
-        private void OnOpenInstructionSummaryReport(object parameter) => OpenInstructionSummaryReport();
+        private void OpenSummaryReport(object parameter) => OpenInstructionSummaryReport();
 
-        private void OnOpenBrokerLimitSettings(object parameter) => OpenBrokerLimitSettings();
+        private void OpenBrokerLimitSettings(object parameter) => OpenBrokerLimitSettings();
 
-        private void OnOpenDoNotShowSetting(object parameter) => OpenDoNotShowSetting();
+        private void OpenDoNotShowSetting(object parameter) => OpenDoNotShowSetting();
 
         /// <summary>
         /// It passes true rather than null, unlike the neighbouring handlers.
         /// </summary>
-        private void OnLoadCommonMessaging(object parameter) => loadcommonmessaging(true);
+        private void loadWndwLvl1Menu13(object parameter) => loadcommonmessaging(true);
 
-        private void OnNetPositionScripWise(object parameter) => NetPositionScripWiseClick(null);
+        private void LaunchNetPosScripWise(object parameter) => NetPositionScripWiseClick(null);
 
-        private void OnNetPositionClientWise(object parameter) => NetPositionClientWiseClick(null);
+        private void LaunchNetPosClientWise(object parameter) => NetPositionClientWiseClick(null);
 
-        private void OnTraderTickerMenu(object parameter) => TraderTickerMenuClick(null);
+        private void LaunchTraderTicker(object parameter) => TraderTickerMenuClick(null);
 
-        private void OnDigitalClockMenu(object parameter) => DigitalClockMenuMenuClick(null);
+        private void loadDigitalClock(object parameter) => DigitalClockMenuMenuClick(null);
 
-        private void OnTradeLimits(object parameter) => TradeLimits_Click(null);
+        private void TradeLimitsMenu_Click(object parameter) => TradeLimits_Click(null);
 
-        private void OnMenuCommandB(object parameter) => 쌋();
+        private void OpenLockScreenMenu_Click(object parameter) => OpenLockScreenWindow_Click();
 
-        private void OnMenuCommandC(object parameter) => 시();
+        private void DownMenu_Click(object parameter) => DownMenu_Click();
 
-        private void OnUpMenu(object parameter) => UpMenu_Click();
+        private void UpMenu_Click(object parameter) => UpMenu_Click();
 
-        private void OnBowTradeLimitMargin(object parameter) => BowTradeLimitMargin_Click();
+        private void BowTradeLimitMarginMenu_Click(object parameter) => BowTradeLimitMargin_Click();
 
         /// <summary>
         /// The field order, types and sizes must stay exactly as they are, because the struct is

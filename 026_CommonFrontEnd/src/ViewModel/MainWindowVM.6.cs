@@ -25,8 +25,6 @@ using System.Windows;
 
 namespace CommonFrontEnd.ViewModel
 {
-    // The request sender, Processor.ClientRequest, under another name.
-    using TradeRequestProcessor = CommonFrontEnd.Processor.ClientRequest;
     // The login session (MarketWatch.Shared.SessionData) read under another name.
     using UtilityUI = MarketWatch.Shared.SessionData;
     public sealed partial class MainWindowVM : BaseViewModel, INotifyPropertyChanged

@@ -15,8 +15,8 @@ using System.Windows.Input;
 
 namespace CommonFrontEnd.ViewModel.Order
 {
-    // The request sender, Processor.ClientRequest, under another name.
-    using ExecuteMessageBroker = CommonFrontEnd.Processor.ClientRequest;
+    // The member query sender under another name.
+    using ExecuteMessageBroker = CommonFrontEnd.Utility.MemberQuery;
     // The login session (MarketWatch.Shared.SessionData) read under another name.
     using GlobalOrderRelated = MarketWatch.Shared.SessionData;
     /// <summary>

@@ -1,0 +1,353 @@
+using CommonFrontEnd.Common;
+using CommonFrontEnd.Model.Trade;
+using CommonFrontEnd.SharedMemories;
+using System;
+using System.Collections.Generic;
+using System.ComponentModel;
+using System.Diagnostics;
+using System.IO;
+using System.Runtime.InteropServices;
+using System.Threading;
+using System.Linq;
+using System.Windows;
+
+namespace CommonFrontEnd.ViewModel
+{
+    /// <summary>
+    /// The main window's members that its other parts use and none declared: the backing fields
+    /// of its properties and commands, the index values of the black window, the trade and log
+    /// writers, and the session values it reads under its own names.
+    /// </summary>
+    public sealed partial class MainWindowVM
+    {
+        /// <summary>The values of LoggingOrder (the log setting): ON writes the order timing log while an order is sent.</summary>
+        public static class LoadingScreenLog
+        {
+            public const string OFF = "0";
+            public const string ON = "1";
+        }
+
+        /// <summary>The separators of the logs Readlogfiles reads: comma for csv files, pipe for the others.</summary>
+        public static string csvFlagNumber = ",";
+        public static string flagNumber = "|";
+
+        public static string LogFileDate => DateTime.Now.ToString("yyyyMMdd");
+
+        public static bool IsSplitEODCompleted;
+
+        public static int InstMemberCode => SIngletonClass.GETInstance.InstId;
+
+        public static int InstTraderCode => SIngletonClass.GETInstance.DealerId;
+
+        public static string WarningMessageContent;
+
+        /// <summary>Raised when the theme changes, so open screens repaint their colours.</summary>
+        public static Action UpdateThemeValue;
+
+        // The segment names of the order entry's segment list.
+        public string cmb_Equity => Enumerations.Segment.Equity.ToString();
+        public string cmb_Derv => Enumerations.Segment.Derivative.ToString();
+        public string cmb_Derv_New => Enumerations.Segment.Derivatives.ToString();
+        public string cmb_Derv_NRI => Enumerations.Segment.MFIndia.ToString();
+        public string cmb_Currency => Enumerations.Segment.Currency.ToString();
+        public string cmb_CDS => Enumerations.Segment.CURRENCY.ToString();
+        public string cmb_Comm => Enumerations.Segment.Commodity.ToString();
+
+        /// <summary>The window name the normal order entry's checks report under.</summary>
+        public string ValInd => Enumerations.WindowName.Normal_OE.ToString();
+        public string GetIndicatorValue { get; set; }
+        public string GetScripID { get; set; }
+
+        // Session values, kept in SIngletonClass.
+        public string UpdateTimeinAd2TRflag { get => SIngletonClass.GETInstance.UpdateTimeinAd2TRflag; set => SIngletonClass.GETInstance.UpdateTimeinAd2TRflag = value; }
+        public string UpdateAuctionTradeinAd2TRflag { get => SIngletonClass.GETInstance.UpdateAuctionTradeinAd2TRflag; set => SIngletonClass.GETInstance.UpdateAuctionTradeinAd2TRflag = value; }
+        public string Hideshowselection { get => SIngletonClass.GETInstance.Hideshowselection; set => SIngletonClass.GETInstance.Hideshowselection = value; }
+        public string NextBulletinPoint { get => SIngletonClass.GETInstance.NextBulletinPoint; set => SIngletonClass.GETInstance.NextBulletinPoint = value; }
+
+        /// <summary>The UI thread's context (synchronizationContext) under the names the main window's parts use.</summary>
+        private static SynchronizationContext 싥싥 => synchronizationContext;
+        public static SynchronizationContext ProcessScripDataSyncCtx => synchronizationContext;
+
+        /// <summary>The key the saved passwords are shifted by (the same key the other password reads use).</summary>
+        private static readonly int 쌣싿 = 10;
+
+        private static EventHandler<PropertyChangedEventArgs> 쌣싎;
+        private EventHandler 쌣싣;
+        private EventHandler 쌣싈;
+        private PropertyChangedEventHandler 쌣싰;
+
+        // The indices shown in the black window: SENSEX and BANKEX values, closes and changes,
+        // and the 20-second bands their ticks fall in.
+        private static Model.IdicesDetailsMain 싥습;
+        private static double 싥슷, 싥쌌, 싥싼, 싥슸, 싥쌟, 싥쌍, 싥스, 싥싌;
+        private static bool 싥싑, 싥싒, 싥싢, 싥쌖, 싥싓, 싥쌓, 싥싾, 싥쌐, 싥싄;
+
+        // The writers of the trade and message logs.
+        private static StreamWriter 싥쌑, 싥싫, 싥싹, 싥십, 싥슰, sw;
+        private static ProcessStartInfo info;
+        private static TradeRequest 쌣슳;
+        private static List<int> institueInstructionSplitIDList;
+
+        /// <summary>The window handle alerts are posted to while the window-message alert mode is on.</summary>
+        private static IntPtr gh_BoltPro;
+
+        [DllImport("user32.dll")]
+        private static extern IntPtr SendMessage(IntPtr hWnd, uint message, IntPtr wParam, IntPtr lParam);
+
+        private static void Notify(string propertyName) => NotifyStaticPropertyChanged(propertyName);
+
+        private static void LaunchSaudaBook(object parameter) => MenuSaudasClick(null);
+
+        private static void CloseWindowsOnEscape_Click(object parameter) => CloseWindowsOnEscape_Click();
+
+        public static void ExecuteSliceOnTime()
+        {
+            CommonFunctions.PrepareStartTimeBasedOrderSlicing();
+            CommonFunctions.StartTimeBasedOrderSlicing();
+        }
+
+        public static void MenuItemBeadopenorupdatedfunctionality() => GetInstance.UpdateInstMenuItem();
+
+        public void LockMe() => OpenLockScreenWindow_Click();
+
+        /// <summary>Shows the login screen that is open, or a new one.</summary>
+        private void ShowLoginScreen()
+        {
+            View.Login.LoginScreen loginScreen = Application.Current.Windows.OfType<View.Login.LoginScreen>().FirstOrDefault() ?? new View.Login.LoginScreen();
+            loginScreen.Owner = Application.Current.MainWindow;
+            loginScreen.Activate();
+            CommonFunctions.GetWindowsLocation(loginScreen);
+            loginScreen.Show();
+            CommonFunctions.AddInWindowsDict(loginScreen);
+        }
+
+        // Generated from the properties and commands that read them.
+        private static bool 쌣싯;
+        private static string 쌣싗;
+        private static string 쌣싮;
+        private static string 쌣쌛;
+        private static string 쌣싂;
+        private static string 쌣쌒;
+        private static string 쌣식;
+        private static bool 쌣쌚;
+        private static string 쌣싘;
+        private static string 쌣슭;
+        private static string 쌣슺;
+        private static string 쌣쌁;
+        private static RelayCommand 쌣싊;
+        private static RelayCommand 쌣심;
+        private static RelayCommand 쌣싽;
+        private static RelayCommand 쌣슮;
+        private static RelayCommand 쌣쌕;
+        private static RelayCommand 쌣슨;
+        private static RelayCommand 쌣쌃;
+        private static RelayCommand 쌣쌆;
+        private static string 쌣슱;
+        private static RelayCommand<CancelEventArgs> 쌣싏;
+        private static RelayCommand 쌣싙;
+        private static RelayCommand 쌣쌞;
+        private static RelayCommand 쌣싆;
+        private static RelayCommand 쌣싪;
+        private static RelayCommand 쌣쌗;
+        private static RelayCommand 쌣싇;
+        private static string 쌣시;
+        private static bool 쌣슪;
+        private static bool 쌣쌄;
+        private static bool 쌣싴;
+        private static bool 쌣싦;
+        private static bool 쌣싃;
+        private static System.Windows.Media.BrushConverter _objBrushConvertor;
+        private static string _DoNotShowSettingVisibility;
+        private static RelayCommand _InstructionTradeCommand;
+        private static string _BrokerLimitSettingVisiblity;
+        private static string _MenuItemSummaryReportVisibility;
+        private static string _OtherTerminalPositionVisibility;
+        private static string _InstructionTradeVisibility;
+        private static string _BrokerEmpanelemntText;
+        private static string _InstMenuheader4shortcut;
+        private static string _InstMenuheader3shortcut;
+        private static string _InstMenuheader2shortcut;
+        private static string _InstMenuheader1shortcut;
+        private static string _parentinstructionheader1;
+        private static string _SplitInstructionheader2;
+        private static string _ParentSplitInstructionheader3;
+        private static string _TradeHeader3;
+        private static string _ViewTransactionHeader1;
+        private static string _InstructionAchknowledgementHeader1;
+        private static string _InstFileSettings2;
+        private static string _InstructionHeader1;
+        private static string _OtherTerminalPosition1;
+        private static string _AllocationReportheader;
+        private static string _AdminTraderPasswordResetheader2;
+        private static string _AllocationReportheader1;
+        private static string _InstAccessRightsheader;
+        private static string _InstAccessRightsText;
+        private static string _expandervisibility;
+        private static bool _AuctionPendingEnabled;
+        private static bool _AuctionOfferEnabled;
+        private static bool _AuctionBatchEnabled;
+        private static bool _AuctionTradeEnabled;
+        private static string _ttOrderProfiling;
+        private static string _OrderProfilingShortCutKey;
+        private static string _ttLogin;
+        private static string _Login;
+        private static string _ttOrderEntryBuy;
+        private static string _ttOrderEntrySell;
+        private static string _ttPendingOrder;
+        private static string _ttTouchline;
+        private static string _Touchline;
+        private static string _ttReturnedOrder;
+        private static string _ReturnedOrderShortCutKey;
+        private static string _ttSaudas;
+        private static string _SaudasShortCutKey;
+        private static string _ttNews;
+        private static string _OrderEntryShortKeyBuy;
+        private static string _OrderEntryShortCutKeyBuy;
+        private static string _ttOrderEntryShortKeyBuy;
+        private static string _OrderEntryShortKeySell;
+        private static string _OrderEntryShortCutKeySell;
+        private static string _PendingOrderHeader;
+        private static string _PendingOrderShortCutKey;
+        private static string _hdOrderDelete;
+        private static string _hdOrderDeleteShortCutKey;
+        private static string _ttOrderEntryShortKeySell;
+        private static string _ttIndexDetails;
+        private static string _IndexDetailsShortCutKey;
+        private static string _ttAllIndices;
+        private static string _AllIndicesShortCutKey;
+        private static string _Instructionheader;
+        private static string _ttNetposScripWise;
+        private static string _OtherTerminalPosition;
+        private static string _NetposScripWiseShortCutKey;
+        private static string _ttWorkspace;
+        private static string _ttNetposClientWise;
+        private static string _NetposClientWiseShortCutKey;
+        private static string _ttAuctionPending;
+        private static string _ttAuctionOfferEntry;
+        private static string _ttAuctionBatch;
+        private static string _MenuItemAdminRegistrationvisiblity;
+        private static string _ttAuctionTouchLine;
+        private static string _MenuItemAddDealerTraderVisibility;
+        private static string _ttAuctionTrade;
+        private static string _ttOnlinePrinting;
+        private static string _MenuItemDealerTraderVisibility;
+        private static string _ttSessionBroadcast;
+        private static string _BOWSettingsVisibility;
+        private static string _ttScripProfiling;
+        private static string _MenuItemAllDealerTraderVisibility;
+        private static string _ttScripHelp;
+        private static string _ScripHelpShortCutKey;
+        private static string _ParentInstructionVisibility;
+        private static string _ttTradeLimits;
+        private static string _TradeLimitsShortCutKey;
+        private static string _ttOpenInterest;
+        private static string _OpenInterestShortCutKey;
+        private static bool _IsParentInstructionEnabled;
+        private static string _ttOptionChain;
+        private static string _OptionChainShortCutKey;
+        private static bool _IsSplitInstructionEnabled;
+        private static string _ttMarketReports;
+        private static string _ViewTransactionVisibility;
+        private static string _MarketReportsShortCutKey;
+        private static string _SplitInstructionVisibility;
+        private static string _ttWebApps;
+        private static string _ParentSplitInstrcutionVisibility;
+        private static string _WebAppsShortCutKey;
+        private static string _ttTwsHelp;
+        private static string _InstructionReportVisibility;
+        private static string _ttVARPercetage;
+        private static string _INSTFileSettingsVisibility;
+        private static string _ttCorporateAction;
+        private static string _BowTradeLimitVisibility;
+        private static string _CorporateActionshortCutKey;
+        private static string _AllocationReportVisibility;
+        private static string _ttTE;
+        private static string _InstAccessRightsVisibility;
+        private static RelayCommand _OtherTerminalPositionCommand;
+        private static string _BrokerEmpanelmentVisibility;
+        private static RelayCommand _ParentInstructionCommand;
+        private static string _TradesInstMenu;
+        private static RelayCommand _ViewTransactionCommand;
+        private static string _InstReportsMenu;
+        private static RelayCommand _SplitInstructionCommand;
+        private static RelayCommand _ParentSplitInstrcutionCommand;
+        private static RelayCommand _InstructionReportCommand;
+        private static string _TESTING;
+        private static RelayCommand _INSTFileSettingsCommand;
+        private static string _INSTInstructionsMenu;
+        private static string _UserManagementMenu;
+        private static string _InstructionAcknowledementVisibility;
+        private static string _InstructionVisibility;
+        private static RelayCommand _AllocationReportCommand;
+        private static string _LimitManagement2;
+        private static RelayCommand _InstAccessRightsCommand;
+        private static RelayCommand _BrokerEmpanelmentCommand;
+        private static string _InstructionSummaryReport2;
+        private static string _BrokerLimitVisiblity;
+        private static RelayCommand 슾싺;
+        private static RelayCommand 슾싋;
+        private static RelayCommand 슾싨;
+        private static RelayCommand 슾싻;
+        private static RelayCommand 슾쌡;
+        private static RelayCommand 슾싶;
+        private static RelayCommand 슾슫;
+        private static RelayCommand 슾슯;
+        private static RelayCommand orderEntryWindowCommand;
+        private static RelayCommand orderEntrySellWindowCommand;
+        private static RelayCommand loginScreenCommand;
+        private static RelayCommand openInterestCommand;
+        private static RelayCommand varpercentageCommand;
+        private static RelayCommand pendingOrderCommand;
+        private static RelayCommand rtnedOrderCommand;
+        private static RelayCommand fulyExecOrderCommand;
+        private static RelayCommand slOrderEntryCommand;
+        private static RelayCommand slRetOrderCommand;
+        private static RelayCommand newsCommand;
+        private static RelayCommand scriphelpCommand;
+        private static RelayCommand scripinfoCommand;
+        private static RelayCommand bulletinCommand;
+        private static RelayCommand menuMarketPictureCommand;
+        private static RelayCommand corporateActionCommand;
+        private static RelayCommand twsHelpCommand;
+        private static RelayCommand ChangePasswordMenuCommand;
+        private static RelayCommand RBICommand;
+        private static RelayCommand SettingsCommand;
+        private static RelayCommand _TrdEntitlement;
+        private static RelayCommand _DisplayTradeFeed;
+        private static RelayCommand _DisplayAdminOTP;
+        private static RelayCommand _Workspace;
+        private static RelayCommand _BrokerLimit;
+        private static RelayCommand _SummaryReportCommand;
+        private static RelayCommand _BrokerLimitSettings;
+        private static RelayCommand _DoNotShowSetting;
+        private static System.Collections.ObjectModel.ObservableCollection<Model.Order.InstitutionalPOEModel> 싥싖;
+        private static string 싥슽;
+        private static string 싥쌘;
+        private static string 싥쌔;
+        private static string 싥슧;
+        private static string 싥싐;
+        private static string 싥쌈;
+        private static string 쌐쌢;
+        private static string 쌐슴;
+        private static string 쌐쌜;
+        private static bool 싥슲;
+        private static bool 쌐싗;
+        private static bool 쌐싮;
+        private static bool 쌐쌛;
+        private static bool 쌐싂;
+        private static bool 쌐쌒;
+        private static bool 쌐식;
+        private static bool 싥쌙;
+        private static bool 쌐싣;
+        private static bool 쌐싈;
+        private static bool 쌐실;
+        private static bool 쌐싩;
+        private static bool 쌐싘;
+        private static bool 쌐슺;
+        private static bool 싥싚;
+        private static bool 쌐쌁;
+        private static string 쌐싊;
+        private static string 쌐심;
+        private static string 쌐싽;
+    }
+}

@@ -110,6 +110,19 @@ namespace CommonFrontEnd.ViewModel
 
         public void LockMe() => OpenLockScreenWindow_Click();
 
+        // The institution menu's commands, under the names they call the screens' openers by.
+        private void OtherTerminalPositionVisib(object parameter) => OpenOtherTerminalPositionScreen();
+        private void ParentInstructionVisib(object parameter) => ParentInstruction();
+        private void ViewTransactionVisib(object parameter) => ViewTransaction();
+        private void SplitInstructionVisib(object parameter) => SplitInstruction();
+        private void _ParentSplitInstrcutionsvisib(object parameter) => ParentSplitInstrcution();
+        private void InstructionReportvisib(object parameter) => InstructionReport();
+        private void INSTFileSettingsvisib(object parameter) => MenuInstFileSettings();
+        private void AllocationReportvisib(object parameter) => AllocationReport();
+        private void InstAccessRightsVisible(object parameter) => InstAccessRights();
+        private void BrokerEmpanelmentvisib(object parameter) => BrokerEmpanelment();
+        private void InstTradeVisibility(object parameter) => InstructionTrade();
+
         /// <summary>Shows the login screen that is open, or a new one.</summary>
         private void ShowLoginScreen()
         {

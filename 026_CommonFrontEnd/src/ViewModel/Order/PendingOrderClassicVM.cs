@@ -1,0 +1,66 @@
+using CommonFrontEnd.Common;
+using CommonFrontEnd.Model.Order;
+using CommonFrontEnd.SharedMemories;
+using System.Collections.Generic;
+using System.Collections.ObjectModel;
+using System.Linq;
+
+namespace CommonFrontEnd.ViewModel.Order
+{
+    /// <summary>
+    /// The classic pending order book: the orders still pending at the exchange (from the order
+    /// memory), keyed by order key, and the book's reply line.
+    /// </summary>
+    public class PendingOrderClassicVM : BaseViewModel
+    {
+        private static PendingOrderClassicVM instance;
+
+        public static PendingOrderClassicVM GETInstance => instance ?? (instance = new PendingOrderClassicVM());
+
+        /// <summary>The number of pending orders the book shows.</summary>
+        public static int Pendingcount;
+
+        public ObservableCollection<OrderModel> PendingOrders { get; } = new ObservableCollection<OrderModel>();
+
+        public Dictionary<string, OrderModel> PendingOrderKeyInfo { get; } = new Dictionary<string, OrderModel>();
+
+        private string reply = string.Empty;
+        public string Reply { get { return reply; } set { reply = value; NotifyPropertyChanged(nameof(Reply)); } }
+
+        private int selectedIndex = -1;
+        public int SelectedIndex { get { return selectedIndex; } set { selectedIndex = value; NotifyPropertyChanged(nameof(SelectedIndex)); } }
+
+        /// <summary>The column the user picked to sort or filter on.</summary>
+        public string selectedColoumnName { get; set; }
+
+        /// <summary>The scrip selected in the touchline when the book opened.</summary>
+        public string SelectedTouchLineScripID { get; set; }
+
+        /// <summary>Set while the total quantity box should not take the focus back.</summary>
+        public bool IgnoreTotQtyFocus { get; set; }
+
+        private PendingOrderClassicVM()
+        {
+            if (MemoryManager.OrderDictionary == null) return;
+            foreach (OrderModel order in MemoryManager.OrderDictionary.Values.Where(o => o.PendingQuantity > 0 && o.InternalOrderStatus != Enumerations.OrderExecutionStatus.Return.ToString()))
+            {
+                PendingOrders.Add(order);
+                if (!string.IsNullOrEmpty(order.OrderKey)) PendingOrderKeyInfo[order.OrderKey] = order;
+            }
+            Pendingcount = PendingOrders.Count;
+        }
+
+        public void RemoveOrderFromCollection(OrderModel order)
+        {
+            OrderModel shown = PendingOrders.FirstOrDefault(o => o == order || (!string.IsNullOrEmpty(o.OrderKey) && o.OrderKey == order?.OrderKey));
+            if (shown != null) PendingOrders.Remove(shown);
+            Pendingcount = PendingOrders.Count;
+        }
+
+        /// <summary>Selects the given row (1 is the first) when the book is shown.</summary>
+        public void ShowFocusFirstTime(int row)
+        {
+            SelectedIndex = PendingOrders.Count == 0 ? -1 : System.Math.Min(row, PendingOrders.Count) - 1;
+        }
+    }
+}

@@ -43,6 +43,7 @@ namespace ExchangeTcpServer
                     }
                 }
                 catch (SocketException) { }
+                catch (InvalidOperationException) { }   // the listener was stopped between two accepts
             }) { IsBackground = true }.Start();
             return objListener;
         }

@@ -36,6 +36,13 @@ namespace Crownwood.Magic.Docking
     public class DockingManager
     {
         public DockingManager(ContainerControl container) { Container = container; }
+        public DockingManager(ContainerControl container, Common.VisualStyle style) : this(container) { }
+        /// <summary>Before a content is hidden, and before the docking context menu opens; the stand-in does neither.</summary>
+        public event System.Action<Content, System.ComponentModel.CancelEventArgs> ContentHiding;
+        public event System.Action<Menus.PopupMenu, System.ComponentModel.CancelEventArgs> ContextMenu;
+        public bool AutoResize { get; set; }
+        /// <summary>Shows the control of every content.</summary>
+        public void ShowAllContents() { foreach (var content in Contents) if (content.Control != null) content.Control.Visible = true; }
         public ContainerControl Container { get; private set; }
         /// <summary>The control that fills what the docked contents leave free.</summary>
         public Control InnerControl { get; set; }
@@ -70,4 +77,15 @@ namespace Crownwood.Magic.Docking
             if (InnerControl != null) { InnerControl.Dock = DockStyle.Fill; InnerControl.BringToFront(); }
         }
     }
+}
+
+namespace Crownwood.Magic.Common
+{
+    public enum VisualStyle { IDE, Plain }
+}
+
+namespace Crownwood.Magic.Menus
+{
+    /// <summary>The docking context menu, which the stand-in does not show.</summary>
+    public class PopupMenu { }
 }

@@ -2,7 +2,7 @@ Imports Utilities.UtilitiesHelper
 Imports CommonDialog
 Imports Constants
 
-Module Config
+Module CommonUtilities
 
 #Region " Properties "
 
@@ -13,7 +13,7 @@ Module Config
 
 #Region "UserGroup"
 
-    Public Sub FillOrderTypes(ByRef cmbExchange As GUI.cmpCombobox, ByRef cmbMarket As GUI.cmpCombobox, ByRef cmbInstrument As GUI.cmpCombobox, ByRef lstOrderTypes As ListBox)
+    Public Sub SetCodeTypeText(ByRef cmbExchange As GUI.cmpCombobox, ByRef cmbMarket As GUI.cmpCombobox, ByRef cmbInstrument As GUI.cmpCombobox, ByRef lstOrderTypes As ListBox)
 
         lstOrderTypes.Items.Clear()
 
@@ -24,7 +24,7 @@ Module Config
 
     End Sub
 
-    Public Function GetOrderTypeValues(ByRef lstOrderTypes As ListBox) As String
+    Public Function GetSelectedFields(ByRef lstOrderTypes As ListBox) As String
 
         Dim selItm = a.f.뽓()
         Dim tmpItm = a.f.뽓()
@@ -45,7 +45,7 @@ Module Config
 
     End Function
 
-    Public Sub SelectOrderTypes(ByVal values As String, ByRef lstOrderTypes As ListBox)
+    Public Sub SetSelectedFields(ByVal values As String, ByRef lstOrderTypes As ListBox)
 
         ' Nothing leaves the current selection as it is. Existing selections are never cleared,
         ' and codes matching none of the four are ignored.
@@ -127,7 +127,7 @@ Module Config
 
 #Region "UserSecurity"
 
-    Public Sub FillMarginTypes(ByRef cmbMarginType As GUI.cmpCombobox)
+    Public Sub FillMarginTypeCombo(ByRef cmbMarginType As GUI.cmpCombobox)
 
         With cmbMarginType
             .Items.Clear()
@@ -137,7 +137,7 @@ Module Config
 
     End Sub
 
-    Public Function GetMarginTypeValue(ByRef cmbMarginType As GUI.cmpCombobox) As String
+    Public Function GetIdFromString(ByRef cmbMarginType As GUI.cmpCombobox) As String
 
         ' The text is upper-cased before matching, so a case matches only when its constant is
         ' upper-case. SetMarginType writes the upper-case form back for the same reason.
@@ -152,7 +152,7 @@ Module Config
 
     End Function
 
-    Public Sub SetMarginType(ByRef cmbMarginType As GUI.cmpCombobox, ByVal value As String)
+    Public Sub SetIdToString(ByRef cmbMarginType As GUI.cmpCombobox, ByVal value As String)
 
         Dim tmp As String
 
@@ -167,7 +167,7 @@ Module Config
 
     End Sub
 
-    Public Sub ClearContract(ByRef contract As ContractSelector.ContractSelector)
+    Public Sub ResetContractSelector(ByRef contract As ContractSelector.ContractSelector)
 
         With contract
             .InstrumentName = a.f.뽓()
@@ -200,7 +200,7 @@ Module Config
 
 #Region "Search Form Creation"
 
-    Public Sub ShowSearchForm(ByVal script As UtilityScript, ByVal exchangeId As Integer, ByVal marketId As Integer, _
+    Public Sub ShowContractSearchForm(ByVal script As UtilityScript, ByVal exchangeId As Integer, ByVal marketId As Integer, _
                                 ByRef searchForm As Search.frmSearchContracts, _
                                 ByVal caller As Object, ByVal mdiParentForm As Form, _
                                 ByVal receiveFunctionName As String, _

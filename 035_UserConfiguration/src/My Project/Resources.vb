@@ -2,7 +2,7 @@ Namespace My.Resources
 
     ''' <summary>
     ''' Texts and pictures of the screens. The resource file is missing, so each text is a
-    ''' placeholder made from its own name and each picture a blank one.
+    ''' placeholder made from its own name (a picture's too: it is the key the designer looks up).
     ''' </summary>
     Friend NotInheritable Class ControlNames
         Friend Shared ReadOnly Property btnAdd As String
@@ -104,7 +104,7 @@ Namespace My.Resources
 
     ''' <summary>
     ''' Texts and pictures of the screens. The resource file is missing, so each text is a
-    ''' placeholder made from its own name and each picture a blank one.
+    ''' placeholder made from its own name (a picture's too: it is the key the designer looks up).
     ''' </summary>
     Friend NotInheritable Class Resource_UserConfig
         Friend Shared Function CTRL_BACKOFFICEID() As String
@@ -149,20 +149,20 @@ Namespace My.Resources
         Friend Shared Function FONT_NAME() As String
             Return "FONT_NAME"
         End Function
-        Friend Shared Function IMAGE_BTNADD() As System.Drawing.Image
-            Return New System.Drawing.Bitmap(16, 16)
+        Friend Shared Function IMAGE_BTNADD() As String
+            Return "IMAGE_BTNADD"
         End Function
-        Friend Shared Function IMAGE_BTNCLOSE() As System.Drawing.Image
-            Return New System.Drawing.Bitmap(16, 16)
+        Friend Shared Function IMAGE_BTNCLOSE() As String
+            Return "IMAGE_BTNCLOSE"
         End Function
-        Friend Shared Function IMAGE_BTNDELETE() As System.Drawing.Image
-            Return New System.Drawing.Bitmap(16, 16)
+        Friend Shared Function IMAGE_BTNDELETE() As String
+            Return "IMAGE_BTNDELETE"
         End Function
-        Friend Shared Function IMAGE_BTNEDIT() As System.Drawing.Image
-            Return New System.Drawing.Bitmap(16, 16)
+        Friend Shared Function IMAGE_BTNEDIT() As String
+            Return "IMAGE_BTNEDIT"
         End Function
-        Friend Shared Function IMAGE_BTNFIND() As System.Drawing.Image
-            Return New System.Drawing.Bitmap(16, 16)
+        Friend Shared Function IMAGE_BTNFIND() As String
+            Return "IMAGE_BTNFIND"
         End Function
         Friend Shared Function LABEL_CMPLABEL1_TEXT() As String
             Return "LABEL_CMPLABEL1_TEXT"
@@ -198,7 +198,7 @@ Namespace My.Resources
 
     ''' <summary>
     ''' Texts and pictures of the screens. The resource file is missing, so each text is a
-    ''' placeholder made from its own name and each picture a blank one.
+    ''' placeholder made from its own name (a picture's too: it is the key the designer looks up).
     ''' </summary>
     Friend NotInheritable Class Strings
         Friend Shared ReadOnly Property Add As String

@@ -265,6 +265,24 @@ namespace CommonFrontEnd.Common
             InstLogintimer.Start();
         }
 
+        /// <summary>
+        /// The role name of an institution login's role code (the codes a dealer or trader is
+        /// registered with): 0 and 1 chief dealer, 2 dealer, 3 admin view, 4 trader, 5 institution admin.
+        /// </summary>
+        public static string GetRole(short role)
+        {
+            switch (role)
+            {
+                case 0:
+                case 1: return ConstantMessages.ChiefDealer;
+                case 2: return Dealer;
+                case 3: return ConstantMessages.AdminView;
+                case 4: return ConstantMessages.Trader;
+                case 5: return ConstantMessages.InstAdmin;
+                default: return role.ToString(CultureInfo.InvariantCulture);
+            }
+        }
+
         /// <summary>Says so when the institution server is not connected.</summary>
         public static void IsInstServerConnectedCheck()
         {

@@ -30,6 +30,8 @@ using CommonFrontEnd.Model.ETIMessageStructure;
 
 namespace CommonFrontEnd.ViewModel
 {
+    // The change-password window, not the processor of the same name.
+    using ChangePassword = CommonFrontEnd.View.Login.ChangePassword;
     // The login session (MarketWatch.Shared.SessionData) read under another name.
     using Globals = MarketWatch.Shared.SessionData;
     /// <summary>

@@ -36,8 +36,12 @@ namespace CommonFrontEnd.SharedMemories
         {
             Connect(connection);
             SQLiteConnection con = connections[connection];
-            if (con.State != ConnectionState.Open)
-                con.Open();
+            if (con.State == ConnectionState.Open)
+                return;
+            con.Open();
+            // The grids' column profiles (ColumnProfilingVM) live in this table.
+            using (SQLiteCommand create = new SQLiteCommand("CREATE TABLE IF NOT EXISTS ColumnProfile (ScreenName TEXT, ColumnName TEXT, ProfileName TEXT, ColPriority INTEGER, DefaultProfile INTEGER, Width TEXT)", con))
+                create.ExecuteNonQuery();
         }
 
         public void CloseConnection(int connection)

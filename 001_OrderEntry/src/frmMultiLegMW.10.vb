@@ -165,7 +165,7 @@ Partial Public Class frmMultiLegMW
     ''' RS, row, then for each visible column RS, column number, ColSeparator, value, ColSeparator,
     ''' flag code. If any lookup throws, the error is logged and the part built so far is returned.
     ''' </summary>
-    Public Function GetPaintExcelMessage(objScripDetails As ScripDetails) As String
+    Public Function GetPaintExcelMessage(objScripDetails As BroadcastReceiver.ScripDetails) As String
         Dim isVwEnable As Boolean = False
 
         Dim rowCnt As Short = 0

@@ -8,7 +8,7 @@ Imports System.Windows
 
 Partial Public Class frmNewMW
     Inherits GUI.cmpForm
-    Implements GUI.IBaseForm
+    Implements IBaseForm
 
 
     Public mainWindow As CommonFrontEnd.View.Touchline.MarketWatch
@@ -20,10 +20,6 @@ Partial Public Class frmNewMW
     Private mintNoOfLegs As Integer
     Private mobjMarketStatistics As Search.frmMarketStatistics
     Private mobjTempMarketWatchController As ZALRORO.LocalMarketWatch.MarketWatchController
-    ''' <summary>
-    ''' Shared by every instance of this form and started at the end of each load.
-    ''' </summary>
-    Private Shared Open_BroadcastControllerTimer As Timers.Timer
 
     ''' <summary>
     ''' Loads the watch rows from the local store or the server, fills the grid, maps the bid/ask

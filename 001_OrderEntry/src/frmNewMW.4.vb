@@ -201,7 +201,7 @@ Partial Public Class frmNewMW
     ''' "610|MW1|2|4,101.5,4". If an exception is thrown, the groups built so far are still
     ''' returned.
     ''' </summary>
-    Public Function GetPaintExcelMessage(ByVal objScripDetails As CommonFrontEnd.Model.ScripDetails) As String
+    Public Function GetPaintExcelMessage(ByVal objScripDetails As BroadcastReceiver.ScripDetails) As String
         Dim blnIsUptick As Boolean = False
         Dim shtRowIndex As Int16 = 0
         Dim shtColIndex As Int16 = 0

@@ -23,11 +23,6 @@ Partial Public Class frmNewMW
     Private mobjScripColl As Utilities.ScriptCollection
     Private mobjSearchEventArg As Search.SearchEventArgs
     Private mobjTempMW As NewTemporaryMW
-    ''' <summary>
-    ''' Shared by every market watch window, so one Start from any window drives the handler for all
-    ''' of them.
-    ''' </summary>
-    Private Shared Close_BroadcastControllerTimer As System.Timers.Timer
     Friend WithEvents mntHeaderDisplay As System.Windows.Forms.ToolStripMenuItem
 
     Private Sub mntAddAlert_Click(sender As Object, e As EventArgs)
@@ -523,7 +518,7 @@ Partial Public Class frmNewMW
     ''' <summary>
     ''' The menu text always offers the opposite of the current header state.
     ''' </summary>
-    Public Sub HeaderDisplayHandler(pblnShowHeader As Boolean) Implements IBaseForm.HeaderDisplayHandler
+    Public Sub HeaderDisplayHandler(pblnShowHeader As Boolean)
         ShowHeader(pblnShowHeader)
         If pblnShowHeader Then
             mntHeaderDisplay.Text = "Hide Header"

@@ -223,7 +223,7 @@ Partial Public Class frmOptionAid
 #End Region
 
 
-    Public Sub MessageArrivedTouchline(ByVal objScripDetails As CommonFrontEnd.Model.ScripDetails)
+    Public Sub MessageArrivedTouchline(ByVal objScripDetails As BroadcastReceiver.ScripDetails)
 
         ' This switches off the cross-thread check for every control in the process, not just this
         ' form, and it stays off after the form closes. Feed callbacks then write to controls

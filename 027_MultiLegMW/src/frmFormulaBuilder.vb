@@ -5,7 +5,7 @@ Imports GUI
 Imports Utilities.UtilitiesHelper
 Imports CommonDialog
 
-Class frmFormulaBuilder
+Public Class frmFormulaBuilder
 
     ''' <summary>
     ''' SaveLocal is raised instead of Save when LoadFromLocal is set, and nothing is sent to the

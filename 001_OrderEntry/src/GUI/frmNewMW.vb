@@ -45,30 +45,6 @@ Partial Public Class frmNewMW
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
 
-    ''' <summary>
-    ''' Hosts WPF content inside this Windows Forms window. The hosted view is the one kept in
-    ''' mainWindow.
-    ''' </summary>
-    Friend WithEvents ElementHost1 As System.Windows.Forms.Integration.ElementHost
-    Friend WithEvents mntOpenAutoOrderExcel As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuRightClick As Vs2010Renderers.Controls.Vs2010ContextMenu
-    Friend WithEvents mntAddScrips As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mntAddBlankRow As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mntBuy As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mntSell As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mntMBP As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mntViewOrderDetails As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mntViewTradeDetails As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mntViewNetPosition As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mntToolStripMenuItemSeperator1 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents mntMWSetting As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mntChart As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mntExportMarketWatch As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mntOpenMarketWatch As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mntToolStripMenuItemSeperator2 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents mntCorprateInfo As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mntViewMarketMovement As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mntToolStripMenuItemSeperator3 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents mntExportAsCSV As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mntTools As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mntToolStripMenuItemSeperator5 As System.Windows.Forms.ToolStripSeparator
@@ -78,7 +54,6 @@ Partial Public Class frmNewMW
     Friend WithEvents mntClose As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mntChartForZALVITRO As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mntToolStripMenuItemSeperator7 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents mntHeaderDisplay As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mntSaveScreenSettings As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mntSaveSymbolSettings As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mntAddScripsFromFile As System.Windows.Forms.ToolStripMenuItem
@@ -92,23 +67,11 @@ Partial Public Class frmNewMW
     Friend WithEvents mntTechnicalReports As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mntAddAlert As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mntOpenOptionAid As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents opfOpenScripFile As System.Windows.Forms.OpenFileDialog
     Friend WithEvents mntScriptCount As System.Windows.Forms.ToolStripMenuItem
 
 #Region " Member Variables "
-    Public mainWindow As CommonFrontEnd.View.Touchline.MarketWatch
 
-    Private mlngMarketWatchId As Long
-    Private mobjRecordHelper As RecordSplitter.RecordHelper
 
-    Private mblnLoaded As Boolean
-    Private mblnHasColumnReOrdered As Boolean
-    Private mobjMWCols As ArrayList
-    Private mHashMWCols As Hashtable
-    Private mHashScripCode As Hashtable
-    Private mHashExcelScripCode As Hashtable
-    Private mstrMarketWatchName As String
-    Private mblnIsTemporaryMarketWatch As Boolean
     Private mblnISFixedMW As Boolean
 
     ''' <summary>
@@ -121,49 +84,18 @@ Partial Public Class frmNewMW
     ''' reachable until it removes its handler.
     ''' </summary>
     Public Shared Event HeaderDisplay As HeaderDisplayEventHandler
-    Public mobjSearchedScript As IScript
 
-    Private mlngBlankRowImageIndex As Long
-    Dim mintMaxRowEver As Integer '' Initially it will be 0. Show when more records LOADED. It will set the number of Rows. 
-    Dim mintNoOfLegs As Integer
 
-    Private mobjMarketStatistics As Search.frmMarketStatistics
-    Private mobjSearchedScriptSearchForm As Search.frmSearchContracts
-    ''' <summary>
-    ''' Same lifetime rule as HeaderDisplay: subscribers must detach, or closed forms are kept in
-    ''' memory.
-    ''' </summary>
-    Public Shared Event OnScriptsAdded As OnScriptsAddedEventHandler
-    Dim mobjMWTokens As ZALRORO.LocalMarketWatch.MarketWatchTokensCollection
-    Dim mobjMWTokensRowWise()() As ZALRORO.LocalMarketWatch.MarketWatchToken
-    Dim mobjScreens As LocalDb.Screen
-    Dim mobjMWFields As ZALRORO.LocalMarketWatch.MarketWatchFieldsCollection
-    Dim mobjMWActualFields As ZALRORO.LocalMarketWatch.MarketWatchFieldsCollection
-    Dim mobjMarketWatch As ZALRORO.LocalMarketWatch.MarketWatch
-    Private mobjTempMarketWatchController As ZALRORO.LocalMarketWatch.MarketWatchController
 
     'As a part of AR-76 indices loading on Landing Screen, Market watch variables were declared public
-    Public mstrID As String
-    Public mstrUSID As String
-    Public mstrName As String
-    Public mstrSegmentId As String
-    Public mstrFormat As String
     ''**************************************
     ''New Columns
     Public mstrCreatedBy As String
     Public mstrCreatedAt As String
     Public mstrLastUpdatedBy As String
     Public mstrLastUpdatedAt As String
-    Public mstrFIELD1 As String    'FLD_SORTING
-    Public mstrFIELD2 As String    'WATCH_TYPE 'SEARCH_DATA
-    Public mstrFIELD3 As String    'BOARD 'SEARCH_CRITERIA
-    Public mstrFIELD4 As String
     Public mstrROWSTATE As String
-    Public mstrType As String
 
-    Public mstrAdmin As String  'HO,BO
-    Public mstrNoOfLegs As String   'For NSEFO
-    Public mstrSearchColumn As String
     ''' <summary>
     ''' This holds a GridConstants.SortType value, not a String, despite the prefix.
     ''' </summary>
@@ -171,27 +103,15 @@ Partial Public Class frmNewMW
     Public mstrSortFrequency As String
 
     'These variable are used for FEED Data
-    Public mMarketList As ArrayList
-    Public mExchangeList As ArrayList
-    Public mNameList As ArrayList
     Public mobjRecordHelperExcelMKT As RecordSplitter.RecordHelper
 
     'INSTANTIST variable
     Private mobjCurrentScrip As IScript
     Private mstrCurrentKey As String
-    ''' <summary>
-    ''' These are typed as Object, so calls on them are bound at run time. A wrong member name fails
-    ''' only when that line executes.
-    ''' </summary>
-    Public mSheet, mExcel As Object  'Used For AUTO Order
 
-    Private mobjScripColl As ScriptCollection
 
-    Private mobjSearchEventArg As Search.SearchEventArgs
 
-    Private mobjTempMW As NewTemporaryMW
 
-    Private mobjMWTokenCollection As ZALRORO.LocalMarketWatch.MarketWatchTokensCollection
 
     ''' <summary>
     ''' Shared timers exist once for the class and are used by every market watch window. The

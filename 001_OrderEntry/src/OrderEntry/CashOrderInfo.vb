@@ -201,6 +201,18 @@ Namespace OrderEntry
             End Set
         End Property
 
+        ''' <summary>Loads the security of the token, exchange and market held.</summary>
+        Public Sub SetScriptInfoDetails()
+            SecurityInfo = TryCast(UtilitiesHelper.UtilityScript.GetInstance.GetScript(ExchangeID, Token, MarketID), SecurityBase)
+        End Sub
+
+        ''' <summary>
+        ''' The hidden text table these defaults come from is not in the tree: each slot returns a
+        ''' fixed placeholder made from its number.
+        ''' </summary>
+        Private Shared Function enc(ByVal pintSlot As Integer) As String
+            Return "enc" & pintSlot
+        End Function
 #Region "GetFakeMessage"
         ''' <summary>
         ''' Mode comes from OrderInfo. Modes 1 and 3 share a message, and any mode other than 1, 2

@@ -282,6 +282,11 @@ Public Class DerivativesOrderInfo
         End Set
     End Property
 
+    ''' <summary>Loads the contract of the token, exchange and market held.</summary>
+    Public Sub SetScriptInfoDetails()
+        ContractInfo = TryCast(UtilitiesHelper.UtilityScript.GetInstance.GetScript(ExchangeID, Token, MarketID), ContractBase)
+    End Sub
+
     ''' <summary>
     ''' Builds the exchange, a record delimiter, and an insert or amend status. SHADOW is treated
     ''' like NEW_. For any other mode the text ends at the delimiter.

@@ -599,6 +599,11 @@ Namespace OrderEntry
             End Set
         End Property
 
+        ''' <summary>
+        ''' The scrip's order-entry preferences, one value a slot as the user settings keep them;
+        ''' every slot starts empty.
+        ''' </summary>
+        Public Property OrderPrefSettings As String() = Enumerable.Repeat(String.Empty, 41).ToArray()
         Public Function ValidateTransactionPwd() As Boolean
             ' A blank or whitespace-only password counts as missing. In that case the
             ' lock-terminal dialog opens in password-validation mode, and ShowDialog blocks the

@@ -23,12 +23,15 @@ using CommonFrontEnd.Model.Admin;
 using CommonFrontEnd.ViewModel.DigitalClock;
 using System.Windows.Controls;
 using CommonFrontEnd.View.Auction;
+using AuctionPending = CommonFrontEnd.View.Auction.AuctionPending;
 using System.IO.Compression;
 using CommonFrontEnd.ViewModel.Admin;
 using CommonFrontEnd.ViewModel.Trade;
 
 namespace CommonFrontEnd.SharedMemories
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using TWSInstructionModel = MarketWatch.Shared.SessionData;
     public static partial class MemoryManager
     {
         private static void UpdateUIGridForIntradayData(MainInstructionModel updatedInstruction)

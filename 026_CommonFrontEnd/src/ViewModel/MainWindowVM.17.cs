@@ -31,6 +31,7 @@ using System.Windows.Threading;
 using System.Windows.Shell;
 using System.Collections.Generic;
 using Utilities;
+using CommonFunctions = CommonFrontEnd.Common.CommonFunctions;
 using System.Net.Http;
 using System.Net.Http.Headers;
 using Microsoft.Win32;
@@ -40,6 +41,8 @@ using CommonFrontEnd.Model.Order;
 
 namespace CommonFrontEnd.ViewModel
 {
+    // The request sender, Processor.ClientRequest, under another name.
+    using ProcessContext = CommonFrontEnd.Processor.ClientRequest;
     /// <summary>
     /// This is ViewModel class for the MainWindow.xaml
     /// </summary>

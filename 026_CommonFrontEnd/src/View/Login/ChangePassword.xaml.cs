@@ -5,6 +5,7 @@ using BroadcastHelper;
 using CommonFrontEnd.Processor;
 using CommonFrontEnd.Processor.INST;
 using Utilities;
+using CommonFunctions = CommonFrontEnd.Common.CommonFunctions;
 using CommonFrontEnd.Common;
 using System.Windows.Media.Animation;
 using Renci.SshNet;
@@ -13,6 +14,8 @@ using CommonFrontEnd.ViewModel;
 
 namespace CommonFrontEnd.View.Login
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using ServiceLocator = MarketWatch.Shared.SessionData;
     /// <summary>
     /// Interaction logic for ChangePassword.xaml
     /// </summary>

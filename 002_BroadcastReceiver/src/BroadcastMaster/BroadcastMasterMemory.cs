@@ -9,6 +9,8 @@ namespace BroadcastMaster
     {
         public static ConcurrentDictionary<Int32, ScripDetails> objScripDetailsConDict = new ConcurrentDictionary<int, ScripDetails>();
         public static ConcurrentDictionary<Int32, IdicesDetails> objIndicesDetailsConDict = new ConcurrentDictionary<int, IdicesDetails>();
+        /// <summary>The last broadcast of each index, by its code.</summary>
+        public static ConcurrentDictionary<Int32, IdicesDetailsMain> objIndicesDict = new ConcurrentDictionary<int, IdicesDetailsMain>();
 
         public static ConcurrentDictionary<Int64, Int32> SpreadMapScrip = new ConcurrentDictionary<long, int>();
         public static ConcurrentDictionary<Int32, AUCTIONMPBDETNFCAST> objScripDetailsConDictAuction = new ConcurrentDictionary<int, AUCTIONMPBDETNFCAST>();

@@ -109,20 +109,9 @@ namespace CommonFrontEnd.Processor
                 logonReply.Month = eLogonReply.Month;
                 logonReply.Day = eLogonReply.Day;
                 logonReply.FailureCount = eLogonReply.FailureCount;
-                // Indexes 0, 4 and 2 hold equity, derivative and currency status; objLogOnStatus
-                // must have at least five entries or this throws and skips the clock set below.
-                MainWindowVM.objLogOnStatus[0].HFLFFLag = eLogonReply.EquityHFLFFlag;
-                MainWindowVM.objLogOnStatus[4].HFLFFLag = eLogonReply.DerHFLFFlag;
-                MainWindowVM.objLogOnStatus[2].HFLFFLag = eLogonReply.CurrHFLFFlag;
-                CommonFunctions.InitializeLimitMemory();
-                // An hour of zero is taken as no server time, so the session clock is left as it
-                // was. A real midnight reply is skipped as well.
-                if (System.Convert.ToInt32(logonReply.Hour) != 0)
-                {
-                    SIngletonClass.GETInstance.TodaysDateTime = new DateTime(System.Convert.ToInt32(logonReply.Year), System.Convert.ToInt32(logonReply.Month), System.Convert.ToInt32(logonReply.Day), System.Convert.ToInt32(logonReply.Hour), System.Convert.ToInt32(logonReply.Minute), System.Convert.ToInt32(logonReply.Second));
-                    CustomDigitalWindowVM.GetInstance.CustomTodaysTime = new DateTime(System.Convert.ToInt32(logonReply.Year), System.Convert.ToInt32(logonReply.Month), System.Convert.ToInt32(logonReply.Day), System.Convert.ToInt32(logonReply.Hour), System.Convert.ToInt32(logonReply.Minute), System.Convert.ToInt32(logonReply.Second));
-                }
-                MainWindowVM.GetInstance.UpdateInstMenuItem();
+                // The screens' part (WPF) is a method of its own: where the screens can't load,
+                // its failure stays in this try and the reply is still passed on below.
+                UpdateScreens(eLogonReply, logonReply);
                 // RollSettNo from the reply is stored as the peer-connected flag.
                 SIngletonClass.GETInstance.IsPeerConnected = eLogonReply.RollSettNo;
             }
@@ -135,6 +124,28 @@ namespace CommonFrontEnd.Processor
                 if (MemoryManager.OnLogonReplyReceived != null)
                     MemoryManager.OnLogonReplyReceived(logonReply);
             }
+        }
+
+        /// <summary>
+        /// The logon status of the segments, the limits and, when the reply has a time, the
+        /// session's and the clock's time, then the institution menu.
+        /// </summary>
+        private static void UpdateScreens(ELogonReply eLogonReply, LogonReply logonReply)
+        {
+            // Indexes 0, 4 and 2 hold equity, derivative and currency status; objLogOnStatus
+            // must have at least five entries or this throws and skips the clock set below.
+            MainWindowVM.objLogOnStatus[0].HFLFFLag = eLogonReply.EquityHFLFFlag;
+            MainWindowVM.objLogOnStatus[4].HFLFFLag = eLogonReply.DerHFLFFlag;
+            MainWindowVM.objLogOnStatus[2].HFLFFLag = eLogonReply.CurrHFLFFlag;
+            CommonFunctions.InitializeLimitMemory();
+            // An hour of zero is taken as no server time, so the session clock is left as it
+            // was. A real midnight reply is skipped as well.
+            if (System.Convert.ToInt32(logonReply.Hour) != 0)
+            {
+                SIngletonClass.GETInstance.TodaysDateTime = new DateTime(System.Convert.ToInt32(logonReply.Year), System.Convert.ToInt32(logonReply.Month), System.Convert.ToInt32(logonReply.Day), System.Convert.ToInt32(logonReply.Hour), System.Convert.ToInt32(logonReply.Minute), System.Convert.ToInt32(logonReply.Second));
+                CustomDigitalWindowVM.GetInstance.CustomTodaysTime = new DateTime(System.Convert.ToInt32(logonReply.Year), System.Convert.ToInt32(logonReply.Month), System.Convert.ToInt32(logonReply.Day), System.Convert.ToInt32(logonReply.Hour), System.Convert.ToInt32(logonReply.Minute), System.Convert.ToInt32(logonReply.Second));
+            }
+            MainWindowVM.GetInstance.UpdateInstMenuItem();
         }
         #endregion
     }

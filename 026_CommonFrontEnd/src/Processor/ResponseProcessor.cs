@@ -1,3 +1,5 @@
+using CommonFrontEnd.Model.ETIMessageStructure;
+
 namespace CommonFrontEnd.Processor
 {
     /// <summary>
@@ -5,5 +7,8 @@ namespace CommonFrontEnd.Processor
     /// </summary>
     public class ResponseProcessor
     {
+        IProcessor _Processor;
+        public ResponseProcessor(IProcessor Processor) => _Processor = Processor;
+        public void ProcessResponse(EBaseReply oEBaseReply) => _Processor.ProcessResponse(oEBaseReply);
     }
 }

@@ -186,10 +186,11 @@ namespace CommonFrontEnd.SharedMemories
                 {
                     Thread.Sleep(100);
                     // The port set in the field initializer is always replaced by the
-                    // CommunicationPort entry of the Bolt.ini TCPCommunication section. A missing
-                    // or non-numeric entry throws, and the exception is only logged, so no socket
-                    // is created.
+                    // CommunicationPort entry of the Bolt.ini TCPCommunication section, and the
+                    // address by its CommunicationIP entry. A missing or non-numeric entry throws,
+                    // and the exception is only logged, so no socket is created.
                     port = Convert.ToInt32(ParserBoltIni.GetSetting("TCPCommunication", "CommunicationPort"));
+                    IP = ParserBoltIni.GetSetting("TCPCommunication", "CommunicationIP");
                     IPEndPoint remoteEP = new IPEndPoint((IPAddress.Parse(IP)), port);
                     // Create the TCP/IP socket.
                     sockXML = new Socket(AddressFamily.InterNetwork,
@@ -208,7 +209,7 @@ namespace CommonFrontEnd.SharedMemories
                     timer.Interval = new TimeSpan(0, 0, 0, 0, 1);
                     // Each call adds another Tick handler. Calling StartClient twice would make
                     // Timer_Tick run twice per tick.
-                    timer.Tick += new EventHandler(Timer_Tick);
+                    timer.Tick += new EventHandler(ProcessMessageQueue);
                     timer.Start();
                 }
                 catch (Exception ex)
@@ -293,7 +294,7 @@ namespace CommonFrontEnd.SharedMemories
                 {
                     StateObject state = new StateObject();
                     state.workSocket = sockXML;
-                    sockXML.BeginReceive(state.buffer, 0, ReceiveBufferSize, 0,
+                    sockXML.BeginReceive(state.buffer, 0, StateObject.BufferSize, 0,
                         new AsyncCallback(ReceiveCallback), state);
                 }
                 catch (Exception ex)
@@ -334,7 +335,7 @@ namespace CommonFrontEnd.SharedMemories
                         // and dequeue must take this same lock, or the queue can be corrupted.
                         lock (msgQueue)
                         {
-                            if (MainWindowVM.GetInstance.LoggingOrder == true)
+                            if (MainWindowVM.GetInstance.LoggingOrder == "1")
                             {
                                 StopwatchUtility.LogMessage(bytesRead.ToString() + ":" + buffer.Length.ToString());
                             }
@@ -348,7 +349,7 @@ namespace CommonFrontEnd.SharedMemories
                         // Get the rest of the data.  
                         StateObject objStateObjct = new StateObject();
                         objStateObjct.workSocket = client;
-                        client.BeginReceive(objStateObjct.buffer, 0, ReceiveBufferSize, 0,
+                        client.BeginReceive(objStateObjct.buffer, 0, StateObject.BufferSize, 0,
                             new AsyncCallback(ReceiveCallback), objStateObjct);
                     }
                     else
@@ -356,51 +357,11 @@ namespace CommonFrontEnd.SharedMemories
                         // A zero-byte read on a socket that no longer reports connected is treated
                         // as the session being taken by another login. Any other zero-byte read
                         // just closes the socket.
-                        if (client != null && !IsConnected(client))
+                        if (client != null && !IsSocketConnected(client))
                         {
-                            // Both branches show the same warning. When already on the UI thread,
-                            // the dialog is shown directly through the dispatcher. Otherwise it is
-                            // marshalled with an extra outer Invoke.
-                            if (System.Windows.Application.Current.Dispatcher.CheckAccess())
-                            {
-                                LoginScreenVM.GETInstanceLogin.LoginEnabilityOpp = false;
-                                LoginScreenVM.GETInstanceLogin.CancelButtonIsEnabled = false;
-                                System.Windows.Application.Current.Dispatcher.Invoke(new Func<MessageBoxResult>(() => MessageBox.Show(Application.Current.MainWindow, "Another user has login using your username/password.", "MWT", MessageBoxButton.OK, MessageBoxImage.Warning)));
-                            }
-                            else
-                            {
-                                LoginScreenVM.GETInstanceLogin.LoginEnabilityOpp = false;
-                                LoginScreenVM.GETInstanceLogin.CancelButtonIsEnabled = false;
-                                System.Windows.Application.Current.Dispatcher.Invoke(DispatcherPriority.Normal, (Action)(() =>
-                                {
-                                    System.Windows.Application.Current.Dispatcher.Invoke(new Func<MessageBoxResult>(() => MessageBox.Show(Application.Current.MainWindow, "Another user has login using your username/password.", "MWT", MessageBoxButton.OK, MessageBoxImage.Warning)));
-                                }));
-                            }
-                            // The close activity runs synchronously on the UI thread before the
-                            // host process and this process are killed. Anything it does must
-                            // finish within this call.
-                            System.Windows.Application.Current.Dispatcher.Invoke(new Action(() =>
-                            {
-                                MainWindowVM.OnCloseApplicationActivity();
-                            }));
-                            // The process name to kill depends on whether the connection goes
-                            // through the proxy host or the server directly.
-                            string serviceName;
-                            if (SocketConnection.GETInstance.IsProxy)
-                                serviceName = "HMEHost";
-                            else
-                                serviceName = "HMEServer";
-
-                            // Only the first matching process is killed. If none is running, that
-                            // step is skipped.
-                            Process p = Process.GetProcessesByName(serviceName).FirstOrDefault();
-
-                            if (p != null)
-                                p.Kill();
-
-                            // Ends this process at once. receiveDone.Set and anything after it are
-                            // not reached on this path.
-                            Process.GetCurrentProcess().Kill();
+                            // The session was taken by another login (WPF, in a method of its own;
+                            // see CloseOnSessionTaken).
+                            CloseOnSessionTaken();
                         }
                         else
                         {
@@ -423,6 +384,58 @@ namespace CommonFrontEnd.SharedMemories
                 {
 
                 }
+            }
+
+            /// <summary>
+            /// Tells the user that another login took the session, closes the front end and ends
+            /// this process and the gateway host. Kept out of ReceiveCallback so that the screens' types
+            /// it uses are loaded only on this path.
+            /// </summary>
+            private static void CloseOnSessionTaken()
+            {
+                // Both branches show the same warning. When already on the UI thread,
+                // the dialog is shown directly through the dispatcher. Otherwise it is
+                // marshalled with an extra outer Invoke.
+                if (System.Windows.Application.Current.Dispatcher.CheckAccess())
+                {
+                    LoginScreenVM.GETInstanceLogin.LoginEnabilityOpp = false;
+                    LoginScreenVM.GETInstanceLogin.CancelButtonIsEnabled = false;
+                    System.Windows.Application.Current.Dispatcher.Invoke(new Func<MessageBoxResult>(() => MessageBox.Show(Application.Current.MainWindow, "Another user has login using your username/password.", "MWT", MessageBoxButton.OK, MessageBoxImage.Warning)));
+                }
+                else
+                {
+                    LoginScreenVM.GETInstanceLogin.LoginEnabilityOpp = false;
+                    LoginScreenVM.GETInstanceLogin.CancelButtonIsEnabled = false;
+                    System.Windows.Application.Current.Dispatcher.Invoke(DispatcherPriority.Normal, (Action)(() =>
+                    {
+                        System.Windows.Application.Current.Dispatcher.Invoke(new Func<MessageBoxResult>(() => MessageBox.Show(Application.Current.MainWindow, "Another user has login using your username/password.", "MWT", MessageBoxButton.OK, MessageBoxImage.Warning)));
+                    }));
+                }
+                // The close activity runs synchronously on the UI thread before the
+                // host process and this process are killed. Anything it does must
+                // finish within this call.
+                System.Windows.Application.Current.Dispatcher.Invoke(new Action(() =>
+                {
+                    MainWindowVM.OnCloseApplicationActivity();
+                }));
+                // The process name to kill depends on whether the connection goes
+                // through the proxy host or the server directly.
+                string serviceName;
+                if (SocketConnection.GETInstance.IsProxy)
+                    serviceName = "HMEHost";
+                else
+                    serviceName = "HMEServer";
+
+                // Only the first matching process is killed. If none is running, that
+                // step is skipped.
+                Process p = Process.GetProcessesByName(serviceName).FirstOrDefault();
+
+                if (p != null)
+                    p.Kill();
+
+                // Ends this process at once. receiveDone.Set and anything after it are
+                // not reached on this path.
+                Process.GetCurrentProcess().Kill();
             }
 
             #endregion End of Private

@@ -81,7 +81,7 @@ namespace CommonFrontEnd.Processor.Order
 
                 }
                 else
-                    MessageBox.Show(Constants.MaximumOrderTosend);
+                    ShowMaximumOrderTosend();
             }
             catch (Exception exp)
             {
@@ -137,7 +137,7 @@ namespace CommonFrontEnd.Processor.Order
                     eOrderRequest = this.ConvertBOWRequestMessage(oOrderModel);
                 }
                 else
-                    MessageBox.Show(Constants.MaximumOrderTosend);
+                    ShowMaximumOrderTosend();
             }
             catch (Exception exp)
             {
@@ -408,7 +408,7 @@ namespace CommonFrontEnd.Processor.Order
                         // and exits the application.
                         if (MemoryManager.OrderDictionary.ContainsKey(strDictKey) && objOrder.OrderAction == Constants.AmendOrder)
                         {
-                            MessageBox.Show(Constants.OrderExistMessage, Constants.Warning, MessageBoxButton.OK, MessageBoxImage.Error);
+                            ShowOrderExistMessage();
                             MainWindowVM.ExitApplication();
                         }
 
@@ -564,6 +564,18 @@ namespace CommonFrontEnd.Processor.Order
                 if (oOrderReply != null)
                     RemoveFromDummyOrderMemory(oOrderReply.MessageTag);
             }
+        }
+
+        // The message boxes (WPF) are methods of their own, so that the callers load where the
+        // screens can't.
+        private static void ShowMaximumOrderTosend()
+        {
+            MessageBox.Show(Constants.MaximumOrderTosend);
+        }
+
+        private static void ShowOrderExistMessage()
+        {
+            MessageBox.Show(Constants.OrderExistMessage, Constants.Warning, MessageBoxButton.OK, MessageBoxImage.Error);
         }
     } 
 }

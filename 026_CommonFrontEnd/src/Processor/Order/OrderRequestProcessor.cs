@@ -12,6 +12,7 @@ using System;
 using System.Collections.Concurrent;
 using System.Linq;
 using System.Text;
+using BOWOrderRequest = BroadcastReceiver.BOWOrderRequest;
 using system = System.Windows;
 
 namespace CommonFrontEnd.Processor.Order

@@ -1,0 +1,165 @@
+using System;
+using System.IO;
+using System.Linq;
+using System.Net.Sockets;
+using System.Threading;
+using System.Windows.Threading;
+using CommonFrontEnd.Controller;
+using CommonFrontEnd.Model;
+using CommonFrontEnd.Model.Order;
+using CommonFrontEnd.Processor;
+using CommonFrontEnd.Processor.Order;
+using CommonFrontEnd.SharedMemories;
+using Xunit;
+
+namespace CommonFrontEnd.Tests
+{
+    /// <summary>
+    /// The front end's side of the order gateway as the login screen starts it: the memories, the
+    /// socket of MemoryManager.AsynchronousClient (Bolt.ini two folders up names the stand-in
+    /// gateway of stubs/OrderGateway on 127.0.0.1) and the ReceiverController, on a thread running
+    /// a dispatcher as the screens' thread does. Requests go out through SenderController; the
+    /// replies come back through ReplyQueue and MemoryManager.DecodeResponse.
+    /// </summary>
+    public class GatewayFixture : IDisposable
+    {
+        const int Port = 19361;
+        readonly string folder = Path.Combine(Path.GetTempPath(), "GatewayTests" + Guid.NewGuid().ToString("N"));
+        readonly string startDirectory = Environment.CurrentDirectory;
+        readonly TcpListener gateway;
+        public Dispatcher Screens;
+
+        public GatewayFixture()
+        {
+            string messages = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Messages.xml");
+            string work = Path.Combine(folder, "bin", "work");
+            Directory.CreateDirectory(work);
+            File.Copy(messages, Path.Combine(work, "Messages.xml"));
+            File.WriteAllLines(Path.Combine(folder, "Bolt.ini"), new[] { "[TCPCommunication]", "CommunicationIP=127.0.0.1", "CommunicationPort=" + Port });
+            Environment.CurrentDirectory = work;
+            gateway = OrderGateway.Program.Start(Port, messages);
+            ManualResetEvent started = new ManualResetEvent(false);
+            new Thread(() =>
+            {
+                Screens = Dispatcher.CurrentDispatcher;
+                MemoryManager.InitializeDefaultMemory();
+                MemoryManager.AsynchronousClient.StartClient();
+                new ReceiverController().ReceiveMessage();
+                started.Set();
+                Dispatcher.Run();
+            }) { IsBackground = true }.Start();
+            started.WaitOne();
+        }
+
+        public void Dispose()
+        {
+            gateway.Stop();
+            Environment.CurrentDirectory = startDirectory;
+            Directory.Delete(folder, true);
+        }
+
+        /// <summary>
+        /// Runs an action on the screens' thread, then waits until the wait handle is set.
+        /// </summary>
+        public void RunAndWait(Action action, WaitHandle done)
+        {
+            Screens.BeginInvoke(DispatcherPriority.Normal, action);
+            Assert.True(done.WaitOne(10000), "no reply from the gateway");
+        }
+    }
+
+    public class GatewayTests : IClassFixture<GatewayFixture>
+    {
+        readonly GatewayFixture gateway;
+
+        public GatewayTests(GatewayFixture fixture)
+        {
+            gateway = fixture;
+        }
+
+        [Fact]
+        public void LogonRequestIsAnsweredToTheLogOnProcessor()
+        {
+            LogonRequest request = new LogonRequest { MemberID = 310, TraderID = 4471, Password = "secret", EquitySegChk = true };
+            LogonReply reply = null;
+            ManualResetEvent done = new ManualResetEvent(false);
+            MemoryManager.OnLogonReplyReceived = r => { reply = r; done.Set(); };
+
+            gateway.RunAndWait(() =>
+            {
+                SenderController.GetInstance.CheckAvailableMemory(new UserRegistration().Convert(request));
+                SenderController.GetInstance.CheckAvailableMemory(new LogOn().Convert(request));
+            }, done);
+
+            Assert.Equal(0, reply.ReplyCode);
+            Assert.Contains("4471", reply.ReplyMsg);
+            Assert.Equal(DateTime.Now.Year.ToString(), reply.Year);
+        }
+
+        static OrderModel Order(int quantity)
+        {
+            return new OrderModel { ScripCode = 500112, OriginalQty = quantity, Price = 10150, BuySellIndicator = "B", OrderAction = "A", OrderType = "L", ClientId = "CL01", ClientType = "CLIENT", OrderRetentionStatus = "EOD", Segment = "Equity" };
+        }
+
+        /// <summary>
+        /// Sends an order through the order processor and waits for the books to get its reply.
+        /// </summary>
+        OrderModel Send(OrderModel order)
+        {
+            OrderModel answered = null;
+            ManualResetEvent done = new ManualResetEvent(false);
+            Action<object, string> books = (o, status) => { answered = (OrderModel)o; done.Set(); };
+            OrderProcessor.OnOrderResponseReceived += books;
+            try
+            {
+                gateway.RunAndWait(() => new OrderRequestProcessor(new AddOrder()).ProcessRequest(order), done);
+            }
+            finally
+            {
+                OrderProcessor.OnOrderResponseReceived -= books;
+            }
+            return answered;
+        }
+
+        [Fact]
+        public void AddedOrderLandsInTheOrderMemoryWithTheGatewaysOrderNumber()
+        {
+            OrderModel added = Send(Order(25));
+
+            OrderModel booked = MemoryManager.OrderDictionary.Values.Single(o => o.MessageTag == added.MessageTag);
+            Assert.Equal("Exits", booked.InternalOrderStatus);
+            Assert.False(string.IsNullOrEmpty(booked.OrderNumber));
+            Assert.Equal(booked.OrderNumber, booked.OrderId);
+
+            // The gateway knows the order by that number: it deletes it.
+            OrderModel delete = Order(25);
+            delete.OrderAction = "D";
+            delete.OrderId = booked.OrderNumber;
+            OrderModel deleted = Send(delete);
+            Assert.Equal(0, deleted.ReplyCode);
+            Assert.Equal("Deleted", deleted.InternalOrderStatus);
+        }
+
+        [Fact]
+        public void RejectedOrderIsReportedAndNotBooked()
+        {
+            string notice = null;
+            Action<string> screens = text => notice = text;
+            OrderProcessor.OrderResponseReceived += screens;
+            OrderModel rejected;
+            try
+            {
+                rejected = Send(Order(0));
+            }
+            finally
+            {
+                OrderProcessor.OrderResponseReceived -= screens;
+            }
+
+            Assert.NotEqual(0, rejected.ReplyCode);
+            Assert.Equal("Deleted", rejected.InternalOrderStatus);
+            Assert.Contains("Quantity", notice);
+            Assert.DoesNotContain(MemoryManager.OrderDictionary.Values, o => o.MessageTag == rejected.MessageTag);
+        }
+    }
+}

@@ -24,11 +24,14 @@ using CommonFrontEnd.View.Settings;
 using CommonFrontEnd.ViewModel.DigitalClock;
 using CommonFrontEnd.ViewModel.Profiling;
 using Utilities;
+using CommonFunctions = CommonFrontEnd.Common.CommonFunctions;
 using static CommonFrontEnd.Common.CommonFunctions;
 
 
 namespace CommonFrontEnd.ViewModel.Alerts
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using DateTimeHelper = MarketWatch.Shared.SessionData;
     public class AlertCatcherVM
     {
         #region declarations

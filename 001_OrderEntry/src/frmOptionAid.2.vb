@@ -16,7 +16,6 @@ Partial Public Class frmOptionAid
     Dim mdblActualLastTradeValue As Double
     Dim mblnProcessCmdKey As Boolean
 
-    Private Declare Ansi Function SetFocus Lib "user32" (ByVal hWnd As IntPtr) As IntPtr
 
     Private Shared mstrOptionName As String
 
@@ -224,7 +223,7 @@ Partial Public Class frmOptionAid
 #End Region
 
 
-    Public Sub MessageArrivedTouchline(ByVal objScripDetails As CommonFrontEnd.Model.ScripDetails)
+    Public Sub MessageArrivedTouchline(ByVal objScripDetails As BroadcastReceiver.ScripDetails)
 
         ' This switches off the cross-thread check for every control in the process, not just this
         ' form, and it stays off after the form closes. Feed callbacks then write to controls

@@ -22,6 +22,7 @@ using System.Runtime.CompilerServices;
 using CommonFrontEnd.View.Institution;
 using CommonFrontEnd.ViewModel.Institution;
 using Utilities;
+using CommonFunctions = CommonFrontEnd.Common.CommonFunctions;
 using Process = System.Diagnostics.Process;
 using CommonFrontEnd.Model.BOWMessageStructure;
 using System.Text.RegularExpressions;
@@ -29,6 +30,8 @@ using CommonFrontEnd.Model.ETIMessageStructure;
 
 namespace CommonFrontEnd.ViewModel
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using Globals = MarketWatch.Shared.SessionData;
     /// <summary>
     /// Class refers to the Viewmodel for Login
     /// </summary>

@@ -21,9 +21,12 @@ using CommonFrontEnd.ViewModel;
 using CommonFrontEnd.ViewModel.Order;
 using Renci.SshNet;
 using Utilities;
+using CommonFunctions = CommonFrontEnd.Common.CommonFunctions;
 
 namespace CommonFrontEnd.ViewModel
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using LogInVM = MarketWatch.Shared.SessionData;
     public sealed partial class MainWindowVM : BaseViewModel, System.ComponentModel.INotifyPropertyChanged
     {
 

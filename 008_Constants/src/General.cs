@@ -1138,8 +1138,38 @@ namespace Constants
         public const String cmbBuySellValue = "cmbBuySellValue";
         public const String f_BackOfficeID = "f_BackOfficeID";
         public const String f_CPCode = "f_CPCode";
+        public const String f_CPDescription = "f_CPDescription";
+        public const String f_DefaultCpCode = "f_DefaultCpCode";
         public const String f_ExchangeId = "f_ExchangeId";
         public const String f_MarketId = "f_MarketId";
+        public const String f_ReservedByte = "f_ReservedByte";
+
+        /// <summary>
+        /// Names the contract margin screen (035 ContractMargin) reads: its optional amount tag, the
+        /// "no value" of a strike or option type, the request parameter text it builds
+        /// (SERVLET_PARAMETER, names joined by FILE_COLUMN_DELIMITER, SERVLET_QUERY_DELIMETER, values),
+        /// the method the contract search hands its pick to, and the texts of its combos.
+        /// </summary>
+        public const String AMOUNT_OPTIONAL_TAG = "AMOUNT_OPTIONAL";
+        public const String NA_VAL = "NA";
+        public const String NO_VAL = "NA";
+        public const String NUMBER_SEPERATOR = ".";
+        public const String FILE_COLUMN_DELIMITER = ",";
+        public const String SERVLET_PARAMETER = "{";
+        public const String SERVLET_QUERY_DELIMETER = "}";
+        public const String INS_COMMODITY_OPTION = "OPTFUT";
+        public const String MyComboBoxDefaultText = "--Select--";
+        public const String SEGMENT_ALL = "ALL";
+        public const String frmSearchContracts_WHATtoDO = "ContractSearchFinished";
+
+        /// <summary>
+        /// True only while the forms designer hosts a screen, which then reaches no server: the
+        /// trading rights list tests it before it takes its data access object.
+        /// </summary>
+        public static bool GetStaticConnectionStringFlag
+        {
+            get { return System.ComponentModel.LicenseManager.UsageMode == System.ComponentModel.LicenseUsageMode.Designtime; }
+        }
 
         /// <summary>
         /// Names of the 31 columns of an order-entry settings row, in column order. Positions 0 to 2

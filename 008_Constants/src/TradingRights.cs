@@ -5,7 +5,7 @@ namespace Constants
     /// IxbeLix.SDKAlgo.Constants.TradingRights when this class is first initialized. The fields are
     /// public and writable, so any assignment changes the value seen by every caller.
     /// </summary>
-    public class TradingRights
+    public partial class TradingRights
     {
         public static string f_Id= IxbeLix.SDKAlgo.Constants.TradingRights.f_Id;
         public static string f_Type= IxbeLix.SDKAlgo.Constants.TradingRights.f_Type;
@@ -53,5 +53,48 @@ namespace Constants
         public static string SERVLET_NAME_PRE_EDIT_TRADING_RIGHT=IxbeLix.SDKAlgo.Constants.TradingRights.SERVLET_NAME_PRE_EDIT_TRADING_RIGHT;
         public static string SERVLET_NAME_LIST_TRADING_RIGHT=IxbeLix.SDKAlgo.Constants.TradingRights.SERVLET_NAME_LIST_TRADING_RIGHT;
         public static string SERVLET_NAME_DELETE_TRADING_RIGHT=IxbeLix.SDKAlgo.Constants.TradingRights.SERVLET_NAME_DELETE_TRADING_RIGHT;
+    }
+}
+
+namespace Constants
+{
+    /// <summary>
+    /// Names of the trading rights screen (035 TradingRights): the special symbol values, the user
+    /// modes, the names of its own controls that it finds by name, the columns it tags its controls
+    /// with, and the empty record it builds (_Fields, the column names each followed by COMMA,
+    /// _From, one empty value per column), read through RecordSplitter.RecordHelper.
+    /// </summary>
+    public partial class TradingRights
+    {
+        public const string FIELD_EMPTY = "";
+        public const string FIELD_MINUSONE = "-1";
+        public const string ALL_SYMBOL = "*";
+        public const string MODE_P = "%";
+        public const string MODE_R = "_";
+        public const string TRADDATE = "TRADDATE";
+        public const string USER_MODE_P = "P";
+        public const string USER_MODE_R = "R";
+        public const string COMMA = "|";
+        public const string _Fields = "0~";
+        public const string _From = "~~~~";
+        public const string _cbExchange = "cbExchange";
+        public const string _cbMarket = "cbMarket";
+        public const string _cbSegment = "cbSegment";
+        public const string _cbMode = "cbMode";
+        public const string _cbFoType = "cbFoType";
+        public const string _rbProfile = "rbProfile";
+        public const string _lvTradingRightRestrictions = "lvTradingRightRestrictions";
+        public const string f_EMSExchange = "EMSExchange";
+        public const string f_EMSMarket = "EMSMarket";
+        public const string f_Instrument = "Instrument";
+        public const string f_FromDate = "FromDate";
+        public const string f_Text = "Text";
+        public const string f_CMNSE = "CMNSE";
+        public const string f_FMNSE = "FMNSE";
+        public const string f_CMBSE = "CMBSE";
+        public const string f_FMBSE = "FMBSE";
+        public const string f_TotalSegments = "TotalSegments";
+        public const string mg_SuspendedRightsMsg = "The trading rights of this user are suspended";
+        public const string ms_CheckMode = "TradingRights.CheckMode: ";
     }
 }

@@ -269,7 +269,7 @@ Module CommonUtilities
 
         Catch ex As Exception
             CallByName(caller, a.f.뽥뽶(), CallType.Set, Cursors.Default)
-            MyMessage.Show(ex.Message, a.f.뽓(), CStr(CallByName(caller, a.f.뽬뽒(), CallType.Get)), 5)
+            MyMessage.Show(ex.Message, a.f.뽓(), CStr(CallByName(caller, a.f.뽬뽒(), CallType.Get)), CustomDialogIcons.Warning)
         Finally
             ' The caller's cursor is reset late-bound on every path. A caller without that
             ' property makes CallByName throw here.

@@ -20,8 +20,8 @@ Partial Class ListDealerCertificate
     Friend WithEvents btnFind As GUI.cmpButton
     Friend WithEvents pnlFind As GUI.cmpPanel
     Friend WithEvents btnAdd As GUI.cmpButton
-    Friend WithEvents ctlInheritedList As InheritedList.InheritedList
-    Friend WithEvents ctlSearchControl As SearchControl.SearchControl
+    Friend WithEvents ctlInheritedList As SearchControl.SearchControl
+    Friend WithEvents ctlSearchControl As InheritedList.InheritedList
     Friend WithEvents pnlDealerCertificate As GUI.cmpPanel
     Friend WithEvents ctlDealerCertificate As UserConfiguration.DealerCertificate
     Friend WithEvents btnDelete As GUI.cmpButton
@@ -43,8 +43,8 @@ Partial Class ListDealerCertificate
         Me.pnlButtons = New GUI.cmpPanel(Me.components)
         Me.btnAdd = New GUI.cmpButton(Me.components)
         Me.btnDelete = New GUI.cmpButton(Me.components)
-        Me.ctlSearchControl = New SearchControl.SearchControl()
-        Me.ctlInheritedList = New InheritedList.InheritedList()
+        Me.ctlSearchControl = New InheritedList.InheritedList()
+        Me.ctlInheritedList = New SearchControl.SearchControl()
         Me.pnlDealerCertificate = New GUI.cmpPanel(Me.components)
         Me.ctlDealerCertificate = New UserConfiguration.DealerCertificate()
         Me.pnlFind.SuspendLayout()

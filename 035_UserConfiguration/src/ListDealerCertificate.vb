@@ -50,12 +50,24 @@ Public Class ListDealerCertificate
     Private m_UseAcceptButton As Boolean = True
     Private m_UseCancelButton As Boolean = True
     Private m_MakeSearchPnlDockable As Boolean = True
+    ' The list and delete requests, and the status and message of a failed or empty list reply.
+    Private Const SCREEN_LIST_DEALERCERTIFICATE As String = "ListDealerCertificates"
+    Private Const SCREEN_DELETE_DEALERCERTIFICATE As String = "DeleteDealerCertificate"
+    Private Const conFAIL As String = "1"
+    Private Const conNoData As String = "No Record Found"
+
+    ''' <summary>True only while the forms designer hosts the list, where no server is reached.</summary>
+    Private ReadOnly Property conSRA As Boolean
+        Get
+            Return LicenseManager.UsageMode = LicenseUsageMode.Designtime
+        End Get
+    End Property
 
 
 #Region "Form Events"
 
     Public Sub New()
-        Const ProcName As String = enText.ec("冲本崱")
+        Dim ProcName As String = enText.ec("冲本崱")
 
 
         'This call is required by the Windows Form Designer.

@@ -479,7 +479,7 @@ Public Class ListMarkToMarket
                     ParentForm.AcceptButton = btnRefresh
                 End If
             Else
-                If ParentForm.AcceptButton.Handle.ToInt32 = btnRefresh.Handle.ToInt32 Then
+                If CType(ParentForm.AcceptButton, Button).Handle.ToInt32 = btnRefresh.Handle.ToInt32 Then
                     If mblnUseAcceptButton = False Then
                         ParentForm.AcceptButton = Nothing
                     End If
@@ -491,7 +491,7 @@ Public Class ListMarkToMarket
                     ParentForm.CancelButton = btnExit
                 End If
             Else
-                If ParentForm.CancelButton.Handle.ToInt32 = btnExit.Handle.ToInt32 Then
+                If CType(ParentForm.CancelButton, Button).Handle.ToInt32 = btnExit.Handle.ToInt32 Then
                     If mblnUseCancelButton = False Then
                         ParentForm.CancelButton = Nothing
                     End If

@@ -1,3 +1,5 @@
+Imports Constants.ListRightLimits
+
 Partial Class ListRightLimits
     Inherits GUI.cmpUserControl
 

@@ -510,6 +510,13 @@ Public Class ListRightLimits
     End Sub
 
     'Added for RI_NEW
+    ''' <summary>True only while the forms designer hosts the list, where no server is reached.</summary>
+    Private ReadOnly Property IsServerConnected As Boolean
+        Get
+            Return LicenseManager.UsageMode = LicenseUsageMode.Designtime
+        End Get
+    End Property
+
     Private Sub ListRightLimits_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' dataToSegmentServer is only assigned here, so every server call in this control depends
         ' on this branch having run.

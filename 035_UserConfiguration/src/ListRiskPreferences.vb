@@ -4,6 +4,7 @@ Imports Utilities.CommonFunctions
 Imports RecordSplitter
 Imports CommonDialog
 Imports InheritedList
+Imports Constants
 Imports Constants.RiskPreferences
 Imports Infrastructure
 #End Region
@@ -11,10 +12,22 @@ Imports Infrastructure
 Partial Public Class ListRiskPreferences
     Inherits GUI.cmpUserControl
 #Region "Parameters"
+    ''' <summary>True only while the forms designer hosts the list, where no server is reached.</summary>
+    Private ReadOnly Property blnIsInDesignMode As Boolean
+        Get
+            Return LicenseManager.UsageMode = LicenseUsageMode.Designtime
+        End Get
+    End Property
     Private CboURPProductList() As String = {ResourceConstants.ALL, "", "", "", ""}
 #End Region
 
 #Region "Variables"
+    ' The icons, buttons and result of this list's message boxes.
+    Private Const YES As CustomDialogIcons = CustomDialogIcons.Information
+    Private Const NO As CustomDialogIcons = CustomDialogIcons.Error
+    Private Const YESNO_ICON As CustomDialogIcons = CustomDialogIcons.Question
+    Private Const OKCANCEL_BUTTON As CustomDialogButtons = CustomDialogButtons.OKCancel
+    Private Const OK_RESULT As CustomDialogResults = CustomDialogResults.OK
     Private isMainFormProbablyClosing As Boolean
     Private gcltGetDataForStocks As GetDataForStocks
     Private gfrmParentForm As Form

@@ -1,4 +1,6 @@
 Imports System.ComponentModel
+Imports Constants
+Imports Constants.General
 Imports GUI.Constants
 Imports CommonDialog
 Imports GUI

@@ -1383,6 +1383,306 @@ Partial Class TradingRights
         Me.Name = "TradingRights"
         Me.Size = New System.Drawing.Size(915, 482)
         Me.SkipOverride = True
+        '
+        'The controls the code of this page names that the layout above does not place; the
+        'permission boxes are those of gbTradingPermissions.
+        '
+        Me.cbCM = New GUI.cmpCombobox()
+        Me.cbCM.Name = "cbCM"
+        Me.cbCMBSE = New GUI.cmpCombobox()
+        Me.cbCMBSE.Name = "cbCMBSE"
+        Me.cbEMSExchange = New GUI.cmpCombobox()
+        Me.cbEMSExchange.Name = "cbEMSExchange"
+        Me.cbEMSMarket = New GUI.cmpCombobox()
+        Me.cbEMSMarket.Name = "cbEMSMarket"
+        Me.cbEMSSegment = New GUI.cmpCombobox()
+        Me.cbEMSSegment.Name = "cbEMSSegment"
+        Me.cbExchange = New GUI.cmpCombobox()
+        Me.cbExchange.Name = "cbExchange"
+        Me.cbFM = New GUI.cmpCombobox()
+        Me.cbFM.Name = "cbFM"
+        Me.cbFMBSE = New GUI.cmpCombobox()
+        Me.cbFMBSE.Name = "cbFMBSE"
+        Me.cbInstrument = New GUI.cmpCombobox()
+        Me.cbInstrument.Name = "cbInstrument"
+        Me.cbMarket = New GUI.cmpCombobox()
+        Me.cbMarket.Name = "cbMarket"
+        Me.cbMode = New GUI.cmpCombobox()
+        Me.cbMode.Name = "cbMode"
+        Me.cbProfileList = New GUI.cmpCombobox()
+        Me.cbProfileList.Name = "cbProfileList"
+        Me.cbSegment = New GUI.cmpCombobox()
+        Me.cbSegment.Name = "cbSegment"
+        Me.cbxCMIdTIFO = New GUI.cmpCombobox()
+        Me.cbxCMIdTIFO.Name = "cbxCMIdTIFO"
+        Me.cbxCheckLevelTIFO = New GUI.cmpCombobox()
+        Me.cbxCheckLevelTIFO.Name = "cbxCheckLevelTIFO"
+        Me.cbxClearingMemberTIFO = New GUI.cmpCombobox()
+        Me.cbxClearingMemberTIFO.Name = "cbxClearingMemberTIFO"
+        Me.cbxExIdTIFO = New GUI.cmpCombobox()
+        Me.cbxExIdTIFO.Name = "cbxExIdTIFO"
+        Me.cbxExchangeTIFO = New GUI.cmpCombobox()
+        Me.cbxExchangeTIFO.Name = "cbxExchangeTIFO"
+        Me.cbxSegmentCodeTIFO = New GUI.cmpCombobox()
+        Me.cbxSegmentCodeTIFO.Name = "cbxSegmentCodeTIFO"
+        Me.cbxSegmentIdTIFO = New GUI.cmpCombobox()
+        Me.cbxSegmentIdTIFO.Name = "cbxSegmentIdTIFO"
+        Me.cbxSegmentTIFO = New GUI.cmpCombobox()
+        Me.cbxSegmentTIFO.Name = "cbxSegmentTIFO"
+        Me.cbxSeriesTIFO = New GUI.cmpCombobox()
+        Me.cbxSeriesTIFO.Name = "cbxSeriesTIFO"
+        Me.cmbColorCode = New GUI.cmpCombobox()
+        Me.cmbColorCode.Name = "cmbColorCode"
+        Me.cmbDealer = New GUI.cmpCombobox()
+        Me.cmbDealer.Name = "cmbDealer"
+        Me.cmbInstrumentType = New GUI.cmpCombobox()
+        Me.cmbInstrumentType.Name = "cmbInstrumentType"
+        Me.cmbLowerStrikePrice = New GUI.cmpCombobox()
+        Me.cmbLowerStrikePrice.Name = "cmbLowerStrikePrice"
+        Me.cmbProfileProduct = New GUI.cmpCombobox()
+        Me.cmbProfileProduct.Name = "cmbProfileProduct"
+        Me.cmbProfileTargetCategory = New GUI.cmpCombobox()
+        Me.cmbProfileTargetCategory.Name = "cmbProfileTargetCategory"
+        Me.cmbProfileTargetExchange = New GUI.cmpCombobox()
+        Me.cmbProfileTargetExchange.Name = "cmbProfileTargetExchange"
+        Me.cmbProfileTargetGroup = New GUI.cmpCombobox()
+        Me.cmbProfileTargetGroup.Name = "cmbProfileTargetGroup"
+        Me.cmbProfileTargetMarket = New GUI.cmpCombobox()
+        Me.cmbProfileTargetMarket.Name = "cmbProfileTargetMarket"
+        Me.cmbProfileTargetProduct = New GUI.cmpCombobox()
+        Me.cmbProfileTargetProduct.Name = "cmbProfileTargetProduct"
+        Me.cmbProfileTargetSegment = New GUI.cmpCombobox()
+        Me.cmbProfileTargetSegment.Name = "cmbProfileTargetSegment"
+        Me.cmpOptionFilter = New GUI.cmpCombobox()
+        Me.cmpOptionFilter.Name = "cmpOptionFilter"
+        Me.cmbStrikePrice = New ContractSelector.ContractSelector()
+        Me.cmbStrikePrice.Name = "cmbStrikePrice"
+        Me.cMarket = New ContractSelector.ContractSelector()
+        Me.cMarket.Name = "cMarket"
+        Me.cntProfileTargetScript = New ContractSelector.ContractSelector()
+        Me.cntProfileTargetScript.Name = "cntProfileTargetScript"
+        Me.txtContractTIFO = New ContractSelector.ContractSelector()
+        Me.txtContractTIFO.Name = "txtContractTIFO"
+        Me.cmdLowerStrikePrice = New GUI.cmpButton()
+        Me.cmdLowerStrikePrice.Name = "cmdLowerStrikePrice"
+        Me.cmdOK = New GUI.cmpButton()
+        Me.cmdOK.Name = "cmdOK"
+        Me.cmdOTR = New GUI.cmpButton()
+        Me.cmdOTR.Name = "cmdOTR"
+        Me.cmdProfileTarFetchBOID = New GUI.cmpButton()
+        Me.cmdProfileTarFetchBOID.Name = "cmdProfileTarFetchBOID"
+        Me.cmdUpperStrikePrice = New GUI.cmpButton()
+        Me.cmdUpperStrikePrice.Name = "cmdUpperStrikePrice"
+        Me.butAccept = New GUI.cmpButton()
+        Me.butAccept.Name = "butAccept"
+        Me.chkProdPerm = New GUI.cmpCheckbox()
+        Me.chkProdPerm.Name = "chkProdPerm"
+        Me.dompProfTarget = New GUI.cmpCheckbox()
+        Me.dompProfTarget.Name = "dompProfTarget"
+        Me.dtpProfileTarExpiry = New System.Windows.Forms.DateTimePicker()
+        Me.dtpProfileTarExpiry.Name = "dtpProfileTarExpiry"
+        Me.grpTradingRightsDetail = New GUI.cmpGroupBox()
+        Me.grpTradingRightsDetail.Name = "grpTradingRightsDetail"
+        Me.grpLoader = Me.gbTradingPermissions
+        Me.tvPermissions = Me.gbTradingPermissions
+        Me.lblBasicReadOnlyClm1TxtBox = New GUI.cmpLabel()
+        Me.lblBasicReadOnlyClm1TxtBox.Name = "lblBasicReadOnlyClm1TxtBox"
+        Me.lblDailyReadOnlyTxtBox = New GUI.cmpLabel()
+        Me.lblDailyReadOnlyTxtBox.Name = "lblDailyReadOnlyTxtBox"
+        Me.lblGroup = New GUI.cmpLabel()
+        Me.lblGroup.Name = "lblGroup"
+        Me.lblProfileTargetExpDate = New GUI.cmpLabel()
+        Me.lblProfileTargetExpDate.Name = "lblProfileTargetExpDate"
+        Me.lblProfileTargetInstName = New GUI.cmpLabel()
+        Me.lblProfileTargetInstName.Name = "lblProfileTargetInstName"
+        Me.lblProfileTargetStrPrice = New GUI.cmpLabel()
+        Me.lblProfileTargetStrPrice.Name = "lblProfileTargetStrPrice"
+        Me.lblProfileTargetTargetScrip = New GUI.cmpLabel()
+        Me.lblProfileTargetTargetScrip.Name = "lblProfileTargetTargetScrip"
+        Me.lstRights = New System.Windows.Forms.ListBox()
+        Me.lstRights.Name = "lstRights"
+        Me.lvTradingRightRestrictions = New System.Windows.Forms.ListBox()
+        Me.lvTradingRightRestrictions.Name = "lvTradingRightRestrictions"
+        Me.rbProfile = New GUI.cmpRadioButton()
+        Me.rbProfile.Name = "rbProfile"
+        Me.rdbAllStrikePrice = New GUI.cmpRadioButton()
+        Me.rdbAllStrikePrice.Name = "rdbAllStrikePrice"
+        Me.txtAccount = New GUI.cmpTextbox()
+        Me.txtAccount.Name = "txtAccount"
+        Me.txtBackOfficeIdTIFO = New GUI.cmpTextbox()
+        Me.txtBackOfficeIdTIFO.Name = "txtBackOfficeIdTIFO"
+        Me.txtDealerCode = New GUI.cmpTextbox()
+        Me.txtDealerCode.Name = "txtDealerCode"
+        Me.txtExchange = New GUI.cmpTextbox()
+        Me.txtExchange.Name = "txtExchange"
+        Me.txtExpiry = New GUI.cmpTextbox()
+        Me.txtExpiry.Name = "txtExpiry"
+        Me.txtFrom = New GUI.cmpTextbox()
+        Me.txtFrom.Name = "txtFrom"
+        Me.txtInstrument = New GUI.cmpTextbox()
+        Me.txtInstrument.Name = "txtInstrument"
+        Me.txtLoginIdTIFO = New GUI.cmpTextbox()
+        Me.txtLoginIdTIFO.Name = "txtLoginIdTIFO"
+        Me.txtOptionTypeMask = New GUI.cmpTextbox()
+        Me.txtOptionTypeMask.Name = "txtOptionTypeMask"
+        Me.txtProfileIdTIFO = New GUI.cmpTextbox()
+        Me.txtProfileIdTIFO.Name = "txtProfileIdTIFO"
+        Me.txtProfileNameTIFO = New GUI.cmpTextbox()
+        Me.txtProfileNameTIFO.Name = "txtProfileNameTIFO"
+        Me.txtProfileNewBOID = New GUI.cmpTextbox()
+        Me.txtProfileNewBOID.Name = "txtProfileNewBOID"
+        Me.txtProfileNewBankAcNo = New GUI.cmpTextbox()
+        Me.txtProfileNewBankAcNo.Name = "txtProfileNewBankAcNo"
+        Me.txtProfileOldBOID = New GUI.cmpTextbox()
+        Me.txtProfileOldBOID.Name = "txtProfileOldBOID"
+        Me.txtProfileOldBankAcNo = New GUI.cmpTextbox()
+        Me.txtProfileOldBankAcNo.Name = "txtProfileOldBankAcNo"
+        Me.txtProfileTarNewBOID = New GUI.cmpTextbox()
+        Me.txtProfileTarNewBOID.Name = "txtProfileTarNewBOID"
+        Me.txtProfileTarNewBankAcNo = New GUI.cmpTextbox()
+        Me.txtProfileTarNewBankAcNo.Name = "txtProfileTarNewBankAcNo"
+        Me.txtProfileTarOldBOID = New GUI.cmpTextbox()
+        Me.txtProfileTarOldBOID.Name = "txtProfileTarOldBOID"
+        Me.txtProfileTarOldBankAcNo = New GUI.cmpTextbox()
+        Me.txtProfileTarOldBankAcNo.Name = "txtProfileTarOldBankAcNo"
+        Me.txtProfileTargetOldTraderId = New GUI.cmpTextbox()
+        Me.txtProfileTargetOldTraderId.Name = "txtProfileTargetOldTraderId"
+        Me.txtProfileTargetScrip = New GUI.cmpTextbox()
+        Me.txtProfileTargetScrip.Name = "txtProfileTargetScrip"
+        Me.txtSymbolTIFO = New GUI.cmpTextbox()
+        Me.txtSymbolTIFO.Name = "txtSymbolTIFO"
+        Me.txtText = New GUI.cmpTextbox()
+        Me.txtText.Name = "txtText"
+        Me.txtUserIdTIFO = New GUI.cmpTextbox()
+        Me.txtUserIdTIFO.Name = "txtUserIdTIFO"
+        Me.txtUserMode = New GUI.cmpTextbox()
+        Me.txtUserMode.Name = "txtUserMode"
+        Me.cmbExchange = New GUI.cmpCombobox()
+        Me.cmbExchange.Name = "cmbExchange"
+        Me.cmbSegment = New GUI.cmpCombobox()
+        Me.cmbSegment.Name = "cmbSegment"
+        Me.txtOptType = New GUI.cmpTextbox()
+        Me.txtOptType.Name = "txtOptType"
+        Me.txtStrikePrice = New GUI.cmpTextbox()
+        Me.txtStrikePrice.Name = "txtStrikePrice"
+        Me.txtInstrumentName = New GUI.cmpTextbox()
+        Me.txtInstrumentName.Name = "txtInstrumentName"
+        Me.txtOrderType = New GUI.cmpTextbox()
+        Me.txtOrderType.Name = "txtOrderType"
+        Me.txtBrokerId = New GUI.cmpTextbox()
+        Me.txtBrokerId.Name = "txtBrokerId"
+        Me.txtUserLevel = New GUI.cmpTextbox()
+        Me.txtUserLevel.Name = "txtUserLevel"
+        Me.txtSecurityGroup = New GUI.cmpTextbox()
+        Me.txtSecurityGroup.Name = "txtSecurityGroup"
+        Me.txtExpiryDate = New GUI.cmpTextbox()
+        Me.txtExpiryDate.Name = "txtExpiryDate"
+        Me.txtSymbol = New GUI.cmpTextbox()
+        Me.txtSymbol.Name = "txtSymbol"
+        Me.cmdClose = New GUI.cmpButton()
+        Me.cmdClose.Name = "cmdClose"
+        Me.cmbMarket = New GUI.cmpCombobox()
+        Me.cmbMarket.Name = "cmbMarket"
+        Me.ChkTradRightsAll = New GUI.cmpCheckbox()
+        Me.ChkTradRightsAll.Name = "ChkTradRightsAll"
+        Me.Controls.Add(Me.cbCM)
+        Me.Controls.Add(Me.cbCMBSE)
+        Me.Controls.Add(Me.cbEMSExchange)
+        Me.Controls.Add(Me.cbEMSMarket)
+        Me.Controls.Add(Me.cbEMSSegment)
+        Me.Controls.Add(Me.cbExchange)
+        Me.Controls.Add(Me.cbFM)
+        Me.Controls.Add(Me.cbFMBSE)
+        Me.Controls.Add(Me.cbInstrument)
+        Me.Controls.Add(Me.cbMarket)
+        Me.Controls.Add(Me.cbMode)
+        Me.Controls.Add(Me.cbProfileList)
+        Me.Controls.Add(Me.cbSegment)
+        Me.Controls.Add(Me.cbxCMIdTIFO)
+        Me.Controls.Add(Me.cbxCheckLevelTIFO)
+        Me.Controls.Add(Me.cbxClearingMemberTIFO)
+        Me.Controls.Add(Me.cbxExIdTIFO)
+        Me.Controls.Add(Me.cbxExchangeTIFO)
+        Me.Controls.Add(Me.cbxSegmentCodeTIFO)
+        Me.Controls.Add(Me.cbxSegmentIdTIFO)
+        Me.Controls.Add(Me.cbxSegmentTIFO)
+        Me.Controls.Add(Me.cbxSeriesTIFO)
+        Me.Controls.Add(Me.cmbColorCode)
+        Me.Controls.Add(Me.cmbDealer)
+        Me.Controls.Add(Me.cmbInstrumentType)
+        Me.Controls.Add(Me.cmbLowerStrikePrice)
+        Me.Controls.Add(Me.cmbProfileProduct)
+        Me.Controls.Add(Me.cmbProfileTargetCategory)
+        Me.Controls.Add(Me.cmbProfileTargetExchange)
+        Me.Controls.Add(Me.cmbProfileTargetGroup)
+        Me.Controls.Add(Me.cmbProfileTargetMarket)
+        Me.Controls.Add(Me.cmbProfileTargetProduct)
+        Me.Controls.Add(Me.cmbProfileTargetSegment)
+        Me.Controls.Add(Me.cmpOptionFilter)
+        Me.Controls.Add(Me.cmbStrikePrice)
+        Me.Controls.Add(Me.cMarket)
+        Me.Controls.Add(Me.cntProfileTargetScript)
+        Me.Controls.Add(Me.txtContractTIFO)
+        Me.Controls.Add(Me.cmdLowerStrikePrice)
+        Me.Controls.Add(Me.cmdOK)
+        Me.Controls.Add(Me.cmdOTR)
+        Me.Controls.Add(Me.cmdProfileTarFetchBOID)
+        Me.Controls.Add(Me.cmdUpperStrikePrice)
+        Me.Controls.Add(Me.butAccept)
+        Me.Controls.Add(Me.chkProdPerm)
+        Me.Controls.Add(Me.dompProfTarget)
+        Me.Controls.Add(Me.dtpProfileTarExpiry)
+        Me.Controls.Add(Me.grpTradingRightsDetail)
+        Me.Controls.Add(Me.lblBasicReadOnlyClm1TxtBox)
+        Me.Controls.Add(Me.lblDailyReadOnlyTxtBox)
+        Me.Controls.Add(Me.lblGroup)
+        Me.Controls.Add(Me.lblProfileTargetExpDate)
+        Me.Controls.Add(Me.lblProfileTargetInstName)
+        Me.Controls.Add(Me.lblProfileTargetStrPrice)
+        Me.Controls.Add(Me.lblProfileTargetTargetScrip)
+        Me.Controls.Add(Me.lstRights)
+        Me.Controls.Add(Me.lvTradingRightRestrictions)
+        Me.Controls.Add(Me.rbProfile)
+        Me.Controls.Add(Me.rdbAllStrikePrice)
+        Me.Controls.Add(Me.txtAccount)
+        Me.Controls.Add(Me.txtBackOfficeIdTIFO)
+        Me.Controls.Add(Me.txtDealerCode)
+        Me.Controls.Add(Me.txtExchange)
+        Me.Controls.Add(Me.txtExpiry)
+        Me.Controls.Add(Me.txtFrom)
+        Me.Controls.Add(Me.txtInstrument)
+        Me.Controls.Add(Me.txtLoginIdTIFO)
+        Me.Controls.Add(Me.txtOptionTypeMask)
+        Me.Controls.Add(Me.txtProfileIdTIFO)
+        Me.Controls.Add(Me.txtProfileNameTIFO)
+        Me.Controls.Add(Me.txtProfileNewBOID)
+        Me.Controls.Add(Me.txtProfileNewBankAcNo)
+        Me.Controls.Add(Me.txtProfileOldBOID)
+        Me.Controls.Add(Me.txtProfileOldBankAcNo)
+        Me.Controls.Add(Me.txtProfileTarNewBOID)
+        Me.Controls.Add(Me.txtProfileTarNewBankAcNo)
+        Me.Controls.Add(Me.txtProfileTarOldBOID)
+        Me.Controls.Add(Me.txtProfileTarOldBankAcNo)
+        Me.Controls.Add(Me.txtProfileTargetOldTraderId)
+        Me.Controls.Add(Me.txtProfileTargetScrip)
+        Me.Controls.Add(Me.txtSymbolTIFO)
+        Me.Controls.Add(Me.txtText)
+        Me.Controls.Add(Me.txtUserIdTIFO)
+        Me.Controls.Add(Me.txtUserMode)
+        Me.Controls.Add(Me.cmbExchange)
+        Me.Controls.Add(Me.cmbSegment)
+        Me.Controls.Add(Me.txtOptType)
+        Me.Controls.Add(Me.txtStrikePrice)
+        Me.Controls.Add(Me.txtInstrumentName)
+        Me.Controls.Add(Me.txtOrderType)
+        Me.Controls.Add(Me.txtBrokerId)
+        Me.Controls.Add(Me.txtUserLevel)
+        Me.Controls.Add(Me.txtSecurityGroup)
+        Me.Controls.Add(Me.txtExpiryDate)
+        Me.Controls.Add(Me.txtSymbol)
+        Me.Controls.Add(Me.cmdClose)
+        Me.Controls.Add(Me.cmbMarket)
+        Me.Controls.Add(Me.ChkTradRightsAll)
         Me.gbTradingPermissions.ResumeLayout(False)
         Me.gbTradingPermissions.PerformLayout()
         Me.pnlExclusion.ResumeLayout(False)

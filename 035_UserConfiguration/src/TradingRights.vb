@@ -106,8 +106,8 @@ Partial Public Class TradingRights
     ''' fields moves those handlers to it.
     ''' </summary>
     Friend WithEvents txtTRGUSID As GUI.cmpTextbox
-    Friend WithEvents cboTRGExchange As GUI.cmpCombobox
-    Friend WithEvents cboTRGSegment As GUI.cmpCombobox
+    Friend WithEvents cmbExchange As GUI.cmpCombobox
+    Friend WithEvents cmbSegment As GUI.cmpCombobox
     Friend WithEvents grpTRGPermissions As GUI.cmpGroupBox
     Friend WithEvents chkCancelForOtherAllowed As GUI.cmpCheckbox
     Friend WithEvents chkModificationForOtherAllowed As GUI.cmpCheckbox
@@ -129,13 +129,13 @@ Partial Public Class TradingRights
     Friend WithEvents txtTRGFIELD1 As GUI.cmpTextbox
     Friend WithEvents txtTRGFIELD3 As GUI.cmpTextbox
     Friend WithEvents txtTRGFIELD2 As GUI.cmpTextbox
-    Friend WithEvents txtTRGOptionType As GUI.cmpTextbox
-    Friend WithEvents txtTRGStrikePrice As GUI.cmpTextbox
-    Friend WithEvents txtTRGInstrumentName As GUI.cmpTextbox
-    Friend WithEvents txtTRGType As GUI.cmpTextbox
-    Friend WithEvents txtTRGBRID As GUI.cmpTextbox
-    Friend WithEvents txtTRGUserLevel As GUI.cmpTextbox
-    Friend WithEvents txtTRGSecurityGroup As GUI.cmpTextbox
+    Friend WithEvents txtOptType As GUI.cmpTextbox
+    Friend WithEvents txtStrikePrice As GUI.cmpTextbox
+    Friend WithEvents txtInstrumentName As GUI.cmpTextbox
+    Friend WithEvents txtOrderType As GUI.cmpTextbox
+    Friend WithEvents txtBrokerId As GUI.cmpTextbox
+    Friend WithEvents txtUserLevel As GUI.cmpTextbox
+    Friend WithEvents txtSecurityGroup As GUI.cmpTextbox
 
     Friend WithEvents lblTRGFIELD2 As GUI.cmpLabel
     Friend WithEvents lblTRGFIELD1 As GUI.cmpLabel
@@ -153,24 +153,24 @@ Partial Public Class TradingRights
     Friend WithEvents btnFindUser As GUI.cmpButton
     Friend WithEvents lblLoginId As GUI.cmpLabel
     Friend WithEvents btnSave As GUI.cmpButton
-    Friend WithEvents txtTRGExpiryDate As GUI.cmpTextbox
+    Friend WithEvents txtExpiryDate As GUI.cmpTextbox
     Friend WithEvents lblOtherUsers As GUI.cmpLabel
     Friend WithEvents lblSelf As GUI.cmpLabel
     Friend WithEvents txtUSLOGINID As GUI.cmpTextbox
     Friend WithEvents pnlSymbolSeries As GUI.cmpPanel
-    Friend WithEvents txtTRGSymbol As GUI.cmpTextbox
+    Friend WithEvents txtSymbol As GUI.cmpTextbox
     Friend WithEvents lblSymbol As GUI.cmpLabel
     Friend WithEvents lblSeries As GUI.cmpLabel
     Friend WithEvents btnFindSymbol As GUI.cmpButton
     Friend WithEvents btnFindContract As GUI.cmpButton
     Friend WithEvents lblTRGSeries As GUI.cmpLabel
     Friend WithEvents txtTRGSeries As GUI.AutoCompleteTextBox
-    Friend WithEvents btnCancel As GUI.cmpButton
+    Friend WithEvents cmdClose As GUI.cmpButton
     Friend WithEvents lblBackOfficeId As GUI.cmpLabel
     Friend WithEvents txtUSBackOfficeId As GUI.cmpTextbox
     Friend WithEvents btnClearContract As GUI.cmpButton
     Friend WithEvents lblMarket As GUI.cmpLabel
-    Friend WithEvents cboTRGMarket As GUI.cmpCombobox
+    Friend WithEvents cmbMarket As GUI.cmpCombobox
 
     Friend WithEvents ctlContractSelector As ContractSelector.ContractSelector
     Friend WithEvents dtpTRGValidTill As System.Windows.Forms.DateTimePicker
@@ -184,7 +184,7 @@ Partial Public Class TradingRights
     Friend WithEvents lblOtherPermissions As GUI.cmpLabel
     Friend WithEvents chkBroadcastAllowed As GUI.cmpCheckbox
     Friend WithEvents chkProOrdersAllowed As GUI.cmpCheckbox
-    Friend WithEvents chkSelectALL As GUI.cmpCheckbox
+    Friend WithEvents ChkTradRightsAll As GUI.cmpCheckbox
     'category
     Friend WithEvents cboTRGCategory As GUI.cmpCombobox
     Friend WithEvents lblCategory As GUI.cmpLabel

@@ -1,3 +1,4 @@
+Imports Constants.General
 Imports System.ComponentModel
 Imports Constants
 Imports System.Windows

@@ -1,4 +1,5 @@
 Imports DataForStocks
+Imports Utilities.UtilityKeyEvents
 Imports RecordSplitter
 Imports Utilities
 Imports Constants

@@ -43,6 +43,8 @@ Namespace UtilitiesHelper
         Dim intMaxSegmentID As Integer
         Private Shared objUtilitiesEMS As UtilityEMS
         Public dtInternalCPCodes As DataTable
+        ''' <summary>The text of an exchange combo on which no exchange is chosen.</summary>
+        Public Const Select_Exchange As String = "SELECT"
         Public UtilityblnfitColumn As Boolean
         Public UtilityblnfitHeader As Boolean
         Public UtilityblnfitColumnAll As Boolean
@@ -2291,6 +2293,11 @@ NotAppending:
         ''' without gaps. No match gives a zero-length array through ReDim to -1. A market ID out of
         ''' range is caught and gives Nothing.
         ''' </summary>
+        Public Function GetValidExchanges(ByVal pstrMarketId As String) As String()
+            Return GetValidExchanges(CInt(pstrMarketId))
+        End Function
+
+        ''' <summary>The exchanges of one market id (see above).</summary>
         Public Function GetValidExchanges(ByVal pintMarketId As Integer) As String()
             Dim arrlstExchanges As New ArrayList()
             Dim arrstrExchanges() As String

@@ -247,10 +247,10 @@ Namespace UtilitiesHelper
             Return GetScript(pintExchangeId, plngToken, pintMarketId)
         End Function
 
-        ''' <summary>True when a script with these parts exists.</summary>
+        ''' <summary>True when a script with these parts exists. Some callers pass one more, empty, argument.</summary>
         Public Function ValidateScript(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrInstrumentName As String, _
                                        ByVal pstrExpiryDate As String, ByVal pstrStrikePrice As String, ByVal pstrOptionType As String, _
-                                       ByVal pstrSymbol As String, Optional ByVal pstrSeries As String = "") As Boolean
+                                       ByVal pstrSymbol As String, Optional ByVal pstrSeries As String = "", Optional ByVal pobjUnused As Object = Nothing) As Boolean
             Return GetScript(pintExchangeId, pintMarketId, pstrSymbol, pstrInstrumentName, pstrExpiryDate, pstrStrikePrice, pstrOptionType, pstrSeries) IsNot Nothing
         End Function
 
@@ -287,6 +287,57 @@ Namespace UtilitiesHelper
             If lobjFields Is Nothing Then Return New String() {}
             Return Distinct(CInt(Val(pstrExchangeId)), CInt(Val(pstrMarketId)), lobjFields.ExpiryDate, lobjFields.ExpiryDate)
         End Function
+
+        ''' <summary>
+        ''' The shown expiry dates of the instruments whose names begin with a segment's code (FUT,
+        ''' OPT...), for one symbol or, with an empty symbol, all; earliest first per instrument.
+        ''' </summary>
+        Public Function GetExpiryDatesSegWise(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrSymbol As String, _
+                                              ByVal pstrSegment As String, Optional ByVal pblnFirst As Boolean = False, _
+                                              Optional ByVal pblnSecond As Boolean = False) As String()
+            Dim lobjDates As New List(Of String)
+            For Each lstrInstrument As String In FetchInstrumentNames(pintExchangeId, pintMarketId)
+                If lstrInstrument.StartsWith(If(pstrSegment, ""), StringComparison.OrdinalIgnoreCase) Then
+                    lobjDates.AddRange(GetExpiryDates(pintExchangeId, pintMarketId, pstrSymbol, lstrInstrument, pblnFirst, pblnSecond))
+                End If
+            Next
+            Return lobjDates.Distinct.ToArray
+        End Function
+
+        ''' <summary>Empties the contract parts of a contract selector control (reached late-bound).</summary>
+        Public Sub SetContractControlDefault(ByRef pobjContractSelector As Object)
+            pobjContractSelector.InstrumentName = ""
+            pobjContractSelector.Symbol = ""
+            pobjContractSelector.ExpiryDate = ""
+            pobjContractSelector.DisplayStrikePrice = ""
+            pobjContractSelector.OptionType = ""
+        End Sub
+
+        ''' <summary>The exchange, market and segment ids of the combos, as UtilityEMS reads them.</summary>
+        Public Function GetExchangeId(ByRef pcboExchange As ComboBox) As String
+            Return UtilityEMS.GetInstance.GetExchangeId(pcboExchange)
+        End Function
+
+        Public Function GetMarketId(ByRef pcboMarket As ComboBox) As String
+            Return UtilityEMS.GetInstance.GetMarketId(pcboMarket)
+        End Function
+
+        Public Function GetSegmentId(ByRef pcboSegment As ComboBox) As String
+            Return UtilityEMS.GetInstance.GetSegmentId(pcboSegment)
+        End Function
+
+        ''' <summary>Selects the combo item of a stored exchange, market or segment id, as UtilityEMS does.</summary>
+        Public Sub SetExchangeId(ByRef pcboExchange As ComboBox, ByVal pstrValue As String)
+            UtilityEMS.GetInstance.SetExchangeId(pcboExchange, pstrValue)
+        End Sub
+
+        Public Sub SetMarketId(ByRef pcboMarket As ComboBox, ByVal pstrValue As String)
+            UtilityEMS.GetInstance.SetMarketId(pcboMarket, pstrValue)
+        End Sub
+
+        Public Sub SetSegmentId(ByRef pcboSegment As ComboBox, ByVal pstrValue As String)
+            UtilityEMS.GetInstance.SetSegmentId(pcboSegment, pstrValue)
+        End Sub
 
         ''' <summary>The shown expiry dates of one symbol and instrument, earliest first.</summary>
         Public Function GetExpiryDates(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrSymbol As String, _

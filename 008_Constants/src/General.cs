@@ -837,7 +837,11 @@ namespace Constants
         public const String ACCESS_FRONT_OFFICE = "ACCESS_FRONT_OFFICE";
         public const String ACCOUNT_GENERIC = "ACCOUNT_GENERIC";
         public const String ACCOUNT_PRIVATE = "ACCOUNT_PRIVATE";
-        public const String ADD_MODE = "ADD";
+        /// <summary>
+        /// The id a screen holds for a new record: callers keep it in their Long and Integer id
+        /// fields and compare ids with it, so it is a number that no record has.
+        /// </summary>
+        public const String ADD_MODE = "-1";
         public const String ADD_MULTILEG_SERVICE = "ADD_MULTILEG_SERVICE";
         public const String ALTERNATE_ROWS_ON = "ON";
         public const String ALTERNATE_ROWS_ONLY_DRC_MTA = "ALTERNATE_ROWS_ONLY_DRC_MTA";

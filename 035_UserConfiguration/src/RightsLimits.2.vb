@@ -2162,6 +2162,443 @@ Partial Public Class RightsLimits
         Me.ForeColor = System.Drawing.SystemColors.ControlText
         Me.Name = clsEncDec.AlternativeContent(1824)
         Me.Size = New System.Drawing.Size(814, 519)
+        '
+        'The controls the code of this page names that the layout above does not place. Where
+        'its parts name one control under several names, the names share one control.
+        '
+        Me.lblSegment = New GUI.cmpLabel()
+        Me.lblSegment.Name = "lblSegment"
+        Me.lblInstrument = New GUI.cmpLabel()
+        Me.lblInstrument.Name = "lblInstrument"
+        Me.lblExchange = New GUI.cmpLabel()
+        Me.lblExchange.Name = "lblExchange"
+        Me.txtBranchId = New GUI.cmpTextbox()
+        Me.txtBranchId.Name = "txtBranchId"
+        Me.txtInstrumentName = New GUI.cmpTextbox()
+        Me.txtInstrumentName.Name = "txtInstrumentName"
+        Me.txtStrikePrice = New GUI.cmpTextbox()
+        Me.txtStrikePrice.Name = "txtStrikePrice"
+        Me.txtOptionType = New GUI.cmpTextbox()
+        Me.txtOptionType.Name = "txtOptionType"
+        Me.cboRLSegment = New GUI.cmpCombobox()
+        Me.cboRLSegment.Name = "cboRLSegment"
+        Me.cboRLExchange = New GUI.cmpCombobox()
+        Me.cboRLExchange.Name = "cboRLExchange"
+        Me.pnlPermissions = New GUI.cmpGroupBox()
+        Me.pnlPermissions.Name = "pnlPermissions"
+        Me.txtRLTotalBuyAmount = New GUI.cmpTextbox()
+        Me.txtRLTotalBuyAmount.Name = "txtRLTotalBuyAmount"
+        Me.txtSymbol = New GUI.cmpTextbox()
+        Me.txtSymbol.Name = "txtSymbol"
+        Me.txtGroupId = New GUI.cmpTextbox()
+        Me.txtGroupId.Name = "txtGroupId"
+        Me.btnCancel = New GUI.cmpButton()
+        Me.btnCancel.Name = "btnCancel"
+        Me.btnSave = New GUI.cmpButton()
+        Me.btnSave.Name = "btnSave"
+        Me.txtLngExpiryDate = New GUI.cmpTextbox()
+        Me.txtLngExpiryDate.Name = "txtLngExpiryDate"
+        Me.btnSymbolSearch = New GUI.cmpButton()
+        Me.btnSymbolSearch.Name = "btnSymbolSearch"
+        Me.btnSearchUser = New GUI.cmpButton()
+        Me.btnSearchUser.Name = "btnSearchUser"
+        Me.lblUserID = New GUI.cmpLabel()
+        Me.lblUserID.Name = "lblUserID"
+        Me.txtSearchId = New GUI.cmpTextbox()
+        Me.txtSearchId.Name = "txtSearchId"
+        Me.txtBackOfficeId = New GUI.cmpTextbox()
+        Me.txtBackOfficeId.Name = "txtBackOfficeId"
+        Me.cboRLMarket = New GUI.cmpCombobox()
+        Me.cboRLMarket.Name = "cboRLMarket"
+        Me.lblMarket = New GUI.cmpLabel()
+        Me.lblMarket.Name = "lblMarket"
+        Me.txtProfileName = New GUI.cmpTextbox()
+        Me.txtProfileName.Name = "txtProfileName"
+        Me.btnProfileSearch = New GUI.cmpButton()
+        Me.btnProfileSearch.Name = "btnProfileSearch"
+        Me.txtBCSearch = New ContractSelector.ContractSelector()
+        Me.txtBCSearch.Name = "txtBCSearch"
+        Me.cmbAddNew = New GUI.cmpCombobox()
+        Me.cmbAddNew.Name = "cmbAddNew"
+        Me.cboRLCategory = New GUI.cmpCombobox()
+        Me.cboRLCategory.Name = "cboRLCategory"
+        Me.cboNetQty = New GUI.cmpCombobox()
+        Me.cboNetQty.Name = "cboNetQty"
+        Me.cboRLCHN = New GUI.cmpCombobox()
+        Me.cboRLCHN.Name = "cboRLCHN"
+        Me.cboRLInstrumentName = New GUI.cmpCombobox()
+        Me.cboRLInstrumentName.Name = "cboRLInstrumentName"
+        Me.cboRLLanguages = New GUI.cmpCombobox()
+        Me.cboRLLanguages.Name = "cboRLLanguages"
+        Me.cboRLSegGroup = New GUI.cmpCombobox()
+        Me.cboRLSegGroup.Name = "cboRLSegGroup"
+        Me.cboRLSymbol = New GUI.cmpCombobox()
+        Me.cboRLSymbol.Name = "cboRLSymbol"
+        Me.cboRLTradingDeal = New GUI.cmpCombobox()
+        Me.cboRLTradingDeal.Name = "cboRLTradingDeal"
+        Me.cboRLValidTill = New GUI.cmpCombobox()
+        Me.cboRLValidTill.Name = "cboRLValidTill"
+        Me.cbolevel2mkt = New GUI.cmpCombobox()
+        Me.cbolevel2mkt.Name = "cbolevel2mkt"
+        Me.cbotransactiontype = New GUI.cmpCombobox()
+        Me.cbotransactiontype.Name = "cbotransactiontype"
+        Me.cmbBackOffices = New GUI.cmpCombobox()
+        Me.cmbBackOffices.Name = "cmbBackOffices"
+        Me.cmbBuySell = New GUI.cmpCombobox()
+        Me.cmbBuySell.Name = "cmbBuySell"
+        Me.cmbContract = New GUI.cmpCombobox()
+        Me.cmbContract.Name = "cmbContract"
+        Me.cmbExpiryDate = New GUI.cmpCombobox()
+        Me.cmbExpiryDate.Name = "cmbExpiryDate"
+        Me.cmbInstrumentType = New GUI.cmpCombobox()
+        Me.cmbInstrumentType.Name = "cmbInstrumentType"
+        Me.cmbLevel = New GUI.cmpCombobox()
+        Me.cmbLevel.Name = "cmbLevel"
+        Me.cmbProductType = New GUI.cmpCombobox()
+        Me.cmbProductType.Name = "cmbProductType"
+        Me.cmbSeries = New GUI.cmpCombobox()
+        Me.cmbSeries.Name = "cmbSeries"
+        Me.cmbStrikePrice = New GUI.cmpCombobox()
+        Me.cmbStrikePrice.Name = "cmbStrikePrice"
+        Me.cmbTradeGroup = New GUI.cmpCombobox()
+        Me.cmbTradeGroup.Name = "cmbTradeGroup"
+        Me.cmbrl_area_clearing = New GUI.cmpCombobox()
+        Me.cmbrl_area_clearing.Name = "cmbrl_area_clearing"
+        Me.ctrlMultiOptionsSelection = New GUI.cmpPanel()
+        Me.ctrlMultiOptionsSelection.Name = "ctrlMultiOptionsSelection"
+        Me.gpboptcontract = New GUI.cmpGroupBox()
+        Me.gpboptcontract.Name = "gpboptcontract"
+        Me.chkAll = New GUI.cmpCheckbox()
+        Me.chkAll.Name = "chkAll"
+        Me.chkAllOrders = New GUI.cmpCheckbox()
+        Me.chkAllOrders.Name = "chkAllOrders"
+        Me.chkConfirmedPDF = New GUI.cmpCheckbox()
+        Me.chkConfirmedPDF.Name = "chkConfirmedPDF"
+        Me.chkEnforcedPDF = New GUI.cmpCheckbox()
+        Me.chkEnforcedPDF.Name = "chkEnforcedPDF"
+        Me.chkGeneratePDF = New GUI.cmpCheckbox()
+        Me.chkGeneratePDF.Name = "chkGeneratePDF"
+        Me.chkSentPDF = New GUI.cmpCheckbox()
+        Me.chkSentPDF.Name = "chkSentPDF"
+        Me.chkSignaturePDF = New GUI.cmpCheckbox()
+        Me.chkSignaturePDF.Name = "chkSignaturePDF"
+        Me.chkTemplatePDF = New GUI.cmpCheckbox()
+        Me.chkTemplatePDF.Name = "chkTemplatePDF"
+        Me.chkSpread = New GUI.cmpCheckbox()
+        Me.chkSpread.Name = "chkSpread"
+        Me.chkSubScript = New GUI.cmpCheckbox()
+        Me.chkSubScript.Name = "chkSubScript"
+        Me.chkboxRLIstLimitHoliday = New GUI.cmpCheckbox()
+        Me.chkboxRLIstLimitHoliday.Name = "chkboxRLIstLimitHoliday"
+        Me.chkboxRLIIndLimitHoliday = New GUI.cmpCheckbox()
+        Me.chkboxRLIIndLimitHoliday.Name = "chkboxRLIIndLimitHoliday"
+        Me.chkboxRLIIIndLimitHoliday = New GUI.cmpCheckbox()
+        Me.chkboxRLIIIndLimitHoliday.Name = "chkboxRLIIIndLimitHoliday"
+        Me.chkboxRLIVIndLimitHoliday = New GUI.cmpCheckbox()
+        Me.chkboxRLIVIndLimitHoliday.Name = "chkboxRLIVIndLimitHoliday"
+        Me.chkboxRLVIndLimitHoliday = New GUI.cmpCheckbox()
+        Me.chkboxRLVIndLimitHoliday.Name = "chkboxRLVIndLimitHoliday"
+        Me.chkboxRLVIIndLimitHoliday = New GUI.cmpCheckbox()
+        Me.chkboxRLVIIndLimitHoliday.Name = "chkboxRLVIIndLimitHoliday"
+        Me.chkboxRLVIIIndLimitHoliday = New GUI.cmpCheckbox()
+        Me.chkboxRLVIIIndLimitHoliday.Name = "chkboxRLVIIIndLimitHoliday"
+        Me.chkboxRLIXIndLimitHoliday = New GUI.cmpCheckbox()
+        Me.chkboxRLIXIndLimitHoliday.Name = "chkboxRLIXIndLimitHoliday"
+        Me.rdoRights = New GUI.cmpRadioButton()
+        Me.rdoRights.Name = "rdoRights"
+        Me.rdoLimits = New GUI.cmpRadioButton()
+        Me.rdoLimits.Name = "rdoLimits"
+        Me.rboExpress = New GUI.cmpRadioButton()
+        Me.rboExpress.Name = "rboExpress"
+        Me.rboLight = New GUI.cmpRadioButton()
+        Me.rboLight.Name = "rboLight"
+        Me.rboNormal = New GUI.cmpRadioButton()
+        Me.rboNormal.Name = "rboNormal"
+        Me.rboRush = New GUI.cmpRadioButton()
+        Me.rboRush.Name = "rboRush"
+        Me.rboSaveComplete = New GUI.cmpRadioButton()
+        Me.rboSaveComplete.Name = "rboSaveComplete"
+        Me.rboTrader = New GUI.cmpRadioButton()
+        Me.rboTrader.Name = "rboTrader"
+        Me.btnInclude = New GUI.cmpButton()
+        Me.btnInclude.Name = "btnInclude"
+        Me.lblBackOfficeId = New GUI.cmpLabel()
+        Me.lblBackOfficeId.Name = "lblBackOfficeId"
+        Me.lblCategoryLimit = New GUI.cmpLabel()
+        Me.lblCategoryLimit.Name = "lblCategoryLimit"
+        Me.lblProductLevel = New GUI.cmpLabel()
+        Me.lblProductLevel.Name = "lblProductLevel"
+        Me.lstSeries = New System.Windows.Forms.ListBox()
+        Me.lstSeries.Name = "lstSeries"
+        Me.lstSymbolSeries = New System.Windows.Forms.ListBox()
+        Me.lstSymbolSeries.Name = "lstSymbolSeries"
+        Me.cmeDate = New GUI.cmpTextbox()
+        Me.cmeDate.Name = "cmeDate"
+        Me.txtAutoTickNo = New GUI.cmpTextbox()
+        Me.txtAutoTickNo.Name = "txtAutoTickNo"
+        Me.txtContractSizeMax = New GUI.cmpTextbox()
+        Me.txtContractSizeMax.Name = "txtContractSizeMax"
+        Me.txtContractSizeMin = New GUI.cmpTextbox()
+        Me.txtContractSizeMin.Name = "txtContractSizeMin"
+        Me.txtContractSymbol = New GUI.cmpTextbox()
+        Me.txtContractSymbol.Name = "txtContractSymbol"
+        Me.txtDispSP = New GUI.cmpTextbox()
+        Me.txtDispSP.Name = "txtDispSP"
+        Me.txtExchange = New GUI.cmpTextbox()
+        Me.txtExchange.Name = "txtExchange"
+        Me.txtExpiryDate = New GUI.cmpTextbox()
+        Me.txtExpiryDate.Name = "txtExpiryDate"
+        Me.txtInstrument = New GUI.cmpTextbox()
+        Me.txtInstrument.Name = "txtInstrument"
+        Me.txtInstrumentOpenPositionMax = New GUI.cmpTextbox()
+        Me.txtInstrumentOpenPositionMax.Name = "txtInstrumentOpenPositionMax"
+        Me.txtMPId = New GUI.cmpTextbox()
+        Me.txtMPId.Name = "txtMPId"
+        Me.txtMPName = New GUI.cmpTextbox()
+        Me.txtMPName.Name = "txtMPName"
+        Me.txtMaxAvgTickDepth = New GUI.cmpTextbox()
+        Me.txtMaxAvgTickDepth.Name = "txtMaxAvgTickDepth"
+        Me.txtMaxTickDepth = New GUI.cmpTextbox()
+        Me.txtMaxTickDepth.Name = "txtMaxTickDepth"
+        Me.txtOrderPercentOfTurnOver = New GUI.cmpTextbox()
+        Me.txtOrderPercentOfTurnOver.Name = "txtOrderPercentOfTurnOver"
+        Me.txtQuantityLimit = New GUI.cmpTextbox()
+        Me.txtQuantityLimit.Name = "txtQuantityLimit"
+        Me.txtValueLimit = New GUI.cmpTextbox()
+        Me.txtValueLimit.Name = "txtValueLimit"
+        Me.txtRLCorporateCpCodeLimit = New GUI.cmpTextbox()
+        Me.txtRLCorporateCpCodeLimit.Name = "txtRLCorporateCpCodeLimit"
+        Me.txtRLIndividualCpCodeLimit = New GUI.cmpTextbox()
+        Me.txtRLIndividualCpCodeLimit.Name = "txtRLIndividualCpCodeLimit"
+        Me.txtRLReportTimePeriod = New GUI.cmpTextbox()
+        Me.txtRLReportTimePeriod.Name = "txtRLReportTimePeriod"
+        Me.txtRLSessionExpeLimit = New GUI.cmpTextbox()
+        Me.txtRLSessionExpeLimit.Name = "txtRLSessionExpeLimit"
+        Me.txtSoda = New GUI.cmpTextbox()
+        Me.txtSoda.Name = "txtSoda"
+        Me.txtSpreadAmountLimit = New GUI.cmpTextbox()
+        Me.txtSpreadAmountLimit.Name = "txtSpreadAmountLimit"
+        Me.txtSpreadGTCO = New GUI.cmpTextbox()
+        Me.txtSpreadGTCO.Name = "txtSpreadGTCO"
+        Me.txtSpreadOneTimeUser = New GUI.cmpTextbox()
+        Me.txtSpreadOneTimeUser.Name = "txtSpreadOneTimeUser"
+        Me.txtSpreadPercentOfTurnOver = New GUI.cmpTextbox()
+        Me.txtSpreadPercentOfTurnOver.Name = "txtSpreadPercentOfTurnOver"
+        Me.txtSpreadVolumeLimit = New GUI.cmpTextbox()
+        Me.txtSpreadVolumeLimit.Name = "txtSpreadVolumeLimit"
+        Me.txtTotalOpenPositionMax = New GUI.cmpTextbox()
+        Me.txtTotalOpenPositionMax.Name = "txtTotalOpenPositionMax"
+        Me.txtTroutWhaleSpreads = New GUI.cmpTextbox()
+        Me.txtTroutWhaleSpreads.Name = "txtTroutWhaleSpreads"
+        Me.txtTurnoverAmountLimit = New GUI.cmpTextbox()
+        Me.txtTurnoverAmountLimit.Name = "txtTurnoverAmountLimit"
+        Me.txtTurnoverGTCO = New GUI.cmpTextbox()
+        Me.txtTurnoverGTCO.Name = "txtTurnoverGTCO"
+        Me.txtTurnoverOneTimeUser = New GUI.cmpTextbox()
+        Me.txtTurnoverOneTimeUser.Name = "txtTurnoverOneTimeUser"
+        Me.txtTurnoverVolumeLimit = New GUI.cmpTextbox()
+        Me.txtTurnoverVolumeLimit.Name = "txtTurnoverVolumeLimit"
+        Me.txtrlFixField = New GUI.cmpTextbox()
+        Me.txtrlFixField.Name = "txtrlFixField"
+        Me.txtrl_base_customer = New GUI.cmpTextbox()
+        Me.txtrl_base_customer.Name = "txtrl_base_customer"
+        Me.txtrl_branch_number = New GUI.cmpTextbox()
+        Me.txtrl_branch_number.Name = "txtrl_branch_number"
+        Me.txtrl_cash_balance_limit = New GUI.cmpTextbox()
+        Me.txtrl_cash_balance_limit.Name = "txtrl_cash_balance_limit"
+        Me.txtrl_risk_limit = New GUI.cmpTextbox()
+        Me.txtrl_risk_limit.Name = "txtrl_risk_limit"
+        Me.txtrl_staff_symbol_name = New GUI.cmpTextbox()
+        Me.txtrl_staff_symbol_name.Name = "txtrl_staff_symbol_name"
+        Me.txtrl_symbol = New GUI.cmpTextbox()
+        Me.txtrl_symbol.Name = "txtrl_symbol"
+        Me.txtrl_totalorderamount = New GUI.cmpTextbox()
+        Me.txtrl_totalorderamount.Name = "txtrl_totalorderamount"
+        Me.txtrl_unrealized_pl = New GUI.cmpTextbox()
+        Me.txtrl_unrealized_pl.Name = "txtrl_unrealized_pl"
+        Me.numrl_alert_limit = New GUI.cmpTextbox()
+        Me.numrl_alert_limit.Name = "numrl_alert_limit"
+        Me.numrl_approve_limit = New GUI.cmpTextbox()
+        Me.numrl_approve_limit.Name = "numrl_approve_limit"
+        Me.numrl_balance_limit = New GUI.cmpTextbox()
+        Me.numrl_balance_limit.Name = "numrl_balance_limit"
+        Me.numrl_cbottotalorderquantity = New GUI.cmpTextbox()
+        Me.numrl_cbottotalorderquantity.Name = "numrl_cbottotalorderquantity"
+        Me.numrl_collateral_percentage = New GUI.cmpTextbox()
+        Me.numrl_collateral_percentage.Name = "numrl_collateral_percentage"
+        Me.numrl_intraday_limit = New GUI.cmpTextbox()
+        Me.numrl_intraday_limit.Name = "numrl_intraday_limit"
+        Me.numrl_max_position_exposure_limit = New GUI.cmpTextbox()
+        Me.numrl_max_position_exposure_limit.Name = "numrl_max_position_exposure_limit"
+        Me.numrl_maximum_order_quantity = New GUI.cmpTextbox()
+        Me.numrl_maximum_order_quantity.Name = "numrl_maximum_order_quantity"
+        Me.numrl_maximum_order_value = New GUI.cmpTextbox()
+        Me.numrl_maximum_order_value.Name = "numrl_maximum_order_value"
+        Me.numrl_multiplier_limit = New GUI.cmpTextbox()
+        Me.numrl_multiplier_limit.Name = "numrl_multiplier_limit"
+        Me.numrl_net_amount_limit = New GUI.cmpTextbox()
+        Me.numrl_net_amount_limit.Name = "numrl_net_amount_limit"
+        Me.numrl_net_position_limit = New GUI.cmpTextbox()
+        Me.numrl_net_position_limit.Name = "numrl_net_position_limit"
+        Me.numrl_overnight_limit = New GUI.cmpTextbox()
+        Me.numrl_overnight_limit.Name = "numrl_overnight_limit"
+        Me.numrl_value_of_pledged_collateral = New GUI.cmpTextbox()
+        Me.numrl_value_of_pledged_collateral.Name = "numrl_value_of_pledged_collateral"
+        Me.Controls.Add(Me.lblSegment)
+        Me.Controls.Add(Me.lblInstrument)
+        Me.Controls.Add(Me.lblExchange)
+        Me.Controls.Add(Me.txtBranchId)
+        Me.Controls.Add(Me.txtInstrumentName)
+        Me.Controls.Add(Me.txtStrikePrice)
+        Me.Controls.Add(Me.txtOptionType)
+        Me.Controls.Add(Me.cboRLSegment)
+        Me.Controls.Add(Me.cboRLExchange)
+        Me.Controls.Add(Me.pnlPermissions)
+        Me.Controls.Add(Me.txtRLTotalBuyAmount)
+        Me.Controls.Add(Me.txtSymbol)
+        Me.Controls.Add(Me.txtGroupId)
+        Me.Controls.Add(Me.btnCancel)
+        Me.Controls.Add(Me.btnSave)
+        Me.Controls.Add(Me.txtLngExpiryDate)
+        Me.Controls.Add(Me.btnSymbolSearch)
+        Me.Controls.Add(Me.btnSearchUser)
+        Me.Controls.Add(Me.lblUserID)
+        Me.Controls.Add(Me.txtSearchId)
+        Me.Controls.Add(Me.txtBackOfficeId)
+        Me.Controls.Add(Me.cboRLMarket)
+        Me.Controls.Add(Me.lblMarket)
+        Me.Controls.Add(Me.txtProfileName)
+        Me.Controls.Add(Me.btnProfileSearch)
+        Me.Controls.Add(Me.txtBCSearch)
+        Me.Controls.Add(Me.cmbAddNew)
+        Me.Controls.Add(Me.cboRLCategory)
+        Me.Controls.Add(Me.cboNetQty)
+        Me.Controls.Add(Me.cboRLCHN)
+        Me.Controls.Add(Me.cboRLInstrumentName)
+        Me.Controls.Add(Me.cboRLLanguages)
+        Me.Controls.Add(Me.cboRLSegGroup)
+        Me.Controls.Add(Me.cboRLSymbol)
+        Me.Controls.Add(Me.cboRLTradingDeal)
+        Me.Controls.Add(Me.cboRLValidTill)
+        Me.Controls.Add(Me.cbolevel2mkt)
+        Me.Controls.Add(Me.cbotransactiontype)
+        Me.Controls.Add(Me.cmbBackOffices)
+        Me.Controls.Add(Me.cmbBuySell)
+        Me.Controls.Add(Me.cmbContract)
+        Me.Controls.Add(Me.cmbExpiryDate)
+        Me.Controls.Add(Me.cmbInstrumentType)
+        Me.Controls.Add(Me.cmbLevel)
+        Me.Controls.Add(Me.cmbProductType)
+        Me.Controls.Add(Me.cmbSeries)
+        Me.Controls.Add(Me.cmbStrikePrice)
+        Me.Controls.Add(Me.cmbTradeGroup)
+        Me.Controls.Add(Me.cmbrl_area_clearing)
+        Me.Controls.Add(Me.ctrlMultiOptionsSelection)
+        Me.Controls.Add(Me.gpboptcontract)
+        Me.Controls.Add(Me.chkAll)
+        Me.Controls.Add(Me.chkAllOrders)
+        Me.Controls.Add(Me.chkConfirmedPDF)
+        Me.Controls.Add(Me.chkEnforcedPDF)
+        Me.Controls.Add(Me.chkGeneratePDF)
+        Me.Controls.Add(Me.chkSentPDF)
+        Me.Controls.Add(Me.chkSignaturePDF)
+        Me.Controls.Add(Me.chkTemplatePDF)
+        Me.Controls.Add(Me.chkSpread)
+        Me.Controls.Add(Me.chkSubScript)
+        Me.Controls.Add(Me.chkboxRLIstLimitHoliday)
+        Me.Controls.Add(Me.chkboxRLIIndLimitHoliday)
+        Me.Controls.Add(Me.chkboxRLIIIndLimitHoliday)
+        Me.Controls.Add(Me.chkboxRLIVIndLimitHoliday)
+        Me.Controls.Add(Me.chkboxRLVIndLimitHoliday)
+        Me.Controls.Add(Me.chkboxRLVIIndLimitHoliday)
+        Me.Controls.Add(Me.chkboxRLVIIIndLimitHoliday)
+        Me.Controls.Add(Me.chkboxRLIXIndLimitHoliday)
+        Me.Controls.Add(Me.rdoRights)
+        Me.Controls.Add(Me.rdoLimits)
+        Me.Controls.Add(Me.rboExpress)
+        Me.Controls.Add(Me.rboLight)
+        Me.Controls.Add(Me.rboNormal)
+        Me.Controls.Add(Me.rboRush)
+        Me.Controls.Add(Me.rboSaveComplete)
+        Me.Controls.Add(Me.rboTrader)
+        Me.Controls.Add(Me.btnInclude)
+        Me.Controls.Add(Me.lblBackOfficeId)
+        Me.Controls.Add(Me.lblCategoryLimit)
+        Me.Controls.Add(Me.lblProductLevel)
+        Me.Controls.Add(Me.lstSeries)
+        Me.Controls.Add(Me.lstSymbolSeries)
+        Me.Controls.Add(Me.cmeDate)
+        Me.Controls.Add(Me.txtAutoTickNo)
+        Me.Controls.Add(Me.txtContractSizeMax)
+        Me.Controls.Add(Me.txtContractSizeMin)
+        Me.Controls.Add(Me.txtContractSymbol)
+        Me.Controls.Add(Me.txtDispSP)
+        Me.Controls.Add(Me.txtExchange)
+        Me.Controls.Add(Me.txtExpiryDate)
+        Me.Controls.Add(Me.txtInstrument)
+        Me.Controls.Add(Me.txtInstrumentOpenPositionMax)
+        Me.Controls.Add(Me.txtMPId)
+        Me.Controls.Add(Me.txtMPName)
+        Me.Controls.Add(Me.txtMaxAvgTickDepth)
+        Me.Controls.Add(Me.txtMaxTickDepth)
+        Me.Controls.Add(Me.txtOrderPercentOfTurnOver)
+        Me.Controls.Add(Me.txtQuantityLimit)
+        Me.Controls.Add(Me.txtValueLimit)
+        Me.Controls.Add(Me.txtRLCorporateCpCodeLimit)
+        Me.Controls.Add(Me.txtRLIndividualCpCodeLimit)
+        Me.Controls.Add(Me.txtRLReportTimePeriod)
+        Me.Controls.Add(Me.txtRLSessionExpeLimit)
+        Me.Controls.Add(Me.txtSoda)
+        Me.Controls.Add(Me.txtSpreadAmountLimit)
+        Me.Controls.Add(Me.txtSpreadGTCO)
+        Me.Controls.Add(Me.txtSpreadOneTimeUser)
+        Me.Controls.Add(Me.txtSpreadPercentOfTurnOver)
+        Me.Controls.Add(Me.txtSpreadVolumeLimit)
+        Me.Controls.Add(Me.txtTotalOpenPositionMax)
+        Me.Controls.Add(Me.txtTroutWhaleSpreads)
+        Me.Controls.Add(Me.txtTurnoverAmountLimit)
+        Me.Controls.Add(Me.txtTurnoverGTCO)
+        Me.Controls.Add(Me.txtTurnoverOneTimeUser)
+        Me.Controls.Add(Me.txtTurnoverVolumeLimit)
+        Me.Controls.Add(Me.txtrlFixField)
+        Me.Controls.Add(Me.txtrl_base_customer)
+        Me.Controls.Add(Me.txtrl_branch_number)
+        Me.Controls.Add(Me.txtrl_cash_balance_limit)
+        Me.Controls.Add(Me.txtrl_risk_limit)
+        Me.Controls.Add(Me.txtrl_staff_symbol_name)
+        Me.Controls.Add(Me.txtrl_symbol)
+        Me.Controls.Add(Me.txtrl_totalorderamount)
+        Me.Controls.Add(Me.txtrl_unrealized_pl)
+        Me.Controls.Add(Me.numrl_alert_limit)
+        Me.Controls.Add(Me.numrl_approve_limit)
+        Me.Controls.Add(Me.numrl_balance_limit)
+        Me.Controls.Add(Me.numrl_cbottotalorderquantity)
+        Me.Controls.Add(Me.numrl_collateral_percentage)
+        Me.Controls.Add(Me.numrl_intraday_limit)
+        Me.Controls.Add(Me.numrl_max_position_exposure_limit)
+        Me.Controls.Add(Me.numrl_maximum_order_quantity)
+        Me.Controls.Add(Me.numrl_maximum_order_value)
+        Me.Controls.Add(Me.numrl_multiplier_limit)
+        Me.Controls.Add(Me.numrl_net_amount_limit)
+        Me.Controls.Add(Me.numrl_net_position_limit)
+        Me.Controls.Add(Me.numrl_overnight_limit)
+        Me.Controls.Add(Me.numrl_value_of_pledged_collateral)
+        Me.ContactSelectorUserCntrl = Me.txtBCSearch
+        Me.controlInsertContractSelector = Me.txtBCSearch
+        Me.objRightLimitBean = Me.txtBCSearch
+        Me.ucStocks = Me.txtBCSearch
+        Me.cboNetAmount = Me.cboRLExchange
+        Me.cmbExchange = Me.cboRLExchange
+        Me.cmbRLExchange = Me.cboRLExchange
+        Me.cboTotalOrdAmt = Me.cboRLMarket
+        Me.cmbMarket = Me.cboRLMarket
+        Me.cmbSegment = Me.cboRLSegment
+        Me.cmbInstrtype = Me.cboRLCategory
+        Me.cmbCategory = Me.cboRLCategory
+        Me.cmbProductLevel = Me.cmbProductType
+        Me.radRights = Me.rdoRights
+        Me.radRightsLimits = Me.rdoLimits
+        Me.cmdAccept = Me.btnSave
         Me.GroupBox1.ResumeLayout(False)
         Me.pnlLoginMan.ResumeLayout(False)
         Me.pnlLoginMan.PerformLayout()

@@ -316,8 +316,8 @@ Partial Public Class RightsLimits : Inherits GUI.cmpUserControl
         End If
 
         ' Index 0 and -1 both count as not selected, so the first entry of a combo never marks a
-        ' right.
-        If Me.cmbUserType.SelectedIndex > 0 Then
+        ' right. The page's cmbUserType is the label of the user type, which holds no selection.
+        If TryCast(CObj(Me.cmbUserType), ComboBox)?.SelectedIndex > 0 Then
             lstrRights += gRIGHT_SELECTED
         Else
             lstrRights += gRIGHT_NOT_SELECTED

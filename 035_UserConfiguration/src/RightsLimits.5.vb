@@ -6,6 +6,7 @@ Imports Search
 Imports GUI
 Imports CustomDialogIcons = CommonDialog.CustomDialogIcons
 Imports MyMessage = CommonDialog.MyMessage
+Imports MyConstants = CommonDialog.MyConstants
 
 Partial Public Class RightsLimits
     Inherits GUI.cmpUserControl
@@ -586,36 +587,6 @@ Partial Public Class RightsLimits
             MyMessage.Show(Constants.RightsLimits.SELECT_MARKET_CATEGORY, MyConstants.BLANK, Me.Text, CustomDialogIcons.Information)
 
         End If
-
-    End Sub
-
-    Private Sub cmbMarket_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-
-        Try
-            ' CInt throws on a blank id. The Catch below reports that as a message.
-            Dim intExchangeId As Integer = CInt(objRadingLimit.GetExchangeId(Me.cmbExchange.Text))
-            Dim intMarketId As Integer = CInt(objRadingLimit.GetMarketId(Me.cmbMarket.Text))
-
-            'Check for MarketId and If Equity then there is no Category 
-            If Not intExchangeId = Nothing AndAlso Not intMarketId = Nothing AndAlso Not intMarketId = CDbl(Constants.General.MKT_EQUITY_VALUE) Then
-
-                LoadSymbolAndStrikePriceControl(intExchangeId, intMarketId)
-
-            Else
-                MyMessage.Show(Constants.RightsLimits.WARN_SELECT_EXCHANGE, MyConstants.BLANK, Me.Text, CustomDialogIcons.Information)
-
-            End If
-        Catch objException As Exception
-            Me.objGUIParentForm.Cursor = Cursors.Default
-
-            MyMessage.Show(objException.Message, MyConstants.BLANK, Me.objGUIParentForm.Text, CustomDialogIcons.Warning)
-
-        Finally
-            ' The cursor is reset in Finally as well, so it is restored whether or not the search
-            ' opens.
-            Me.objGUIParentForm.Cursor = Cursors.Default
-
-        End Try
 
     End Sub
 

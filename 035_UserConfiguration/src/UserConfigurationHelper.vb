@@ -18,6 +18,14 @@ Public Module UserConfigurationHelper
     Public Const STR_SELECT_ONE_TRADING_RIGHT_ID As String = "Select a trading right"
 #End Region
 
+#Region " Rights and limits "
+    Public Const STR_EMPTY As String = ""
+    Public Const AMT_TYPE_COMBO_DEFAULT_TEXT As String = "--Select--"
+    ''' <summary>The stored values of a checked and an unchecked box.</summary>
+    Public Const TAG_YES As String = "Y"
+    Public Const TAG_NO As String = "N"
+#End Region
+
 #Region " Risk preferences "
     ''' <summary>The empty text the risk preferences screen starts its fields and titles with.</summary>
     Public Const SGT_ALL As String = ""

@@ -41,8 +41,6 @@ namespace Crownwood.Magic.Docking
         public event System.Action<Content, System.ComponentModel.CancelEventArgs> ContentHiding;
         public event System.Action<Menus.PopupMenu, System.ComponentModel.CancelEventArgs> ContextMenu;
         public bool AutoResize { get; set; }
-        /// <summary>Shows the control of every content.</summary>
-        public void ShowAllContents() { foreach (var content in Contents) if (content.Control != null) content.Control.Visible = true; }
         public ContainerControl Container { get; private set; }
         /// <summary>The control that fills what the docked contents leave free.</summary>
         public Control InnerControl { get; set; }

@@ -82,11 +82,6 @@ namespace Constants
         public const string FORMAT_NA = "NA";
     }
 
-    public static partial class Messages
-    {
-        public const string NO_SELECTED_ITEM_MODIFY = "Select an item to modify";
-    }
-
     public static partial class Titles
     {
         public const string EMS = "User Licence";

@@ -10,6 +10,7 @@ namespace Constants
         public static String COULD_NOT_LOAD_SECURITY_DETAILS = "Could not load the security details: ";
         public static String COULDNOT_SORT = "Could not sort: ";
         public static String NO_RECORDS_FOUND = "No records found.";
+        public static String NO_SELECTED_ITEM_MODIFY = "Select an item to modify";
     }
 
     /// <summary>The request of the scrip master record.</summary>

@@ -2,6 +2,7 @@ Imports System.Text
 Imports Constants
 Imports Utilities
 Imports Infrastructure
+Imports Constants.General
 
 Partial Public Class MultiLegOrderEntryControl
 

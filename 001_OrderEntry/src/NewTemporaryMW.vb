@@ -4,6 +4,8 @@ Imports Infrastructure
 Imports ZALRORO.LocalMarketWatch
 Imports ScreensConstants
 Imports Search
+Imports Utilities
+Imports Utilities.ScreensConstants
 
 ''' <summary>
 ''' Copies a template market watch row and its field rows in the user's local database into a new

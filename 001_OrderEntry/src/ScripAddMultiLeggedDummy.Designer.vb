@@ -1,3 +1,4 @@
+Imports Constants.General
 Partial Class ScripAddMultiLeggedDummy
     Inherits GUI.cmpUserControl
 

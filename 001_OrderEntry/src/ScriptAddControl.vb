@@ -11,6 +11,7 @@ Imports ContractSelector
 Imports Infrastructure
 Imports System.Runtime.InteropServices
 Imports System.Reflection
+Imports Utilities.UtilitiesHelper
 
 ''' <summary>
 ''' One row for building an arbitrage market-watch entry. It picks the contract type, exchange and

@@ -1,4 +1,5 @@
 Imports Infrastructure
+Imports Utilities
 
 ''' <summary>
 ''' Copies the market watch record that the query returns, together with its field rows, into a new

@@ -1,3 +1,4 @@
+Imports Constants.General
 Public Class frmBSEEGRModifyAuction
     Inherits GUI.cmpForm
 

@@ -9,6 +9,7 @@ Imports UserPreference
 Imports Utilities.UtilityOperations
 Imports Utilities.UtilityValidateChar
 Imports System.Web
+Imports Constants.General
 
 Partial Public Class frmDeptOrderEntryPanel
     Inherits cmpForm

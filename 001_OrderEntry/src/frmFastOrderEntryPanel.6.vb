@@ -1,6 +1,7 @@
 Imports Constants
 Imports Infrastructure
 Imports OrderEntry
+Imports Utilities.ScreensConstants
 
 Partial Public Class frmFastOrderEntryPanel
     Inherits System.Windows.Forms.Form

@@ -1,3 +1,4 @@
+Imports Utilities
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmListBSEEGRAuction
     Inherits GUI.cmpForm

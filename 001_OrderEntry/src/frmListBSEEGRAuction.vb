@@ -4,6 +4,7 @@ Option Explicit On
 Imports CommonDialog
 Imports Infrastructure
 Imports RecordSplitter
+Imports Utilities
 
 Public Class frmListBSEEGRAuction
     Inherits GUI.cmpForm

@@ -7,6 +7,8 @@ Imports Infrastructure
 Imports CommonDialog
 
 Imports System.Data.SqlClient
+Imports Infrastructure.Logger
+Imports LoginBackOfficeIdControl.User
 
 Public Class frmListFormula
 #Region " Windows Form Designer generated code "

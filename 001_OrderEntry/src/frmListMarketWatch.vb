@@ -8,6 +8,7 @@ Imports Utilities
 Imports Search
 Imports KeyMaps
 Imports Infrastructure
+Imports Constants.General
 
 ''' <summary>
 ''' This form lists the user's market watches and opens predefined, index, industry and option chain

@@ -12,6 +12,8 @@ Imports Constants.AuctionBean
 Imports Constants.UserBean
 Imports Constants.OrderBean
 Imports Accelerator_Trading
+Imports Constants.StockConstants.UtilString
+Imports LoginBackOfficeIdControl.User
 
 #End Region
 

@@ -22,6 +22,7 @@ Imports SearchNameSpace
 Imports Setting
 Imports UserConfiguration
 Imports WpfColorSetting
+Imports Constants.General
 
 Partial Public Class frmMultiLegMW
     Inherits cmpForm

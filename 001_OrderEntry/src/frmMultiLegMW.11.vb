@@ -13,6 +13,7 @@ Imports CommonDialog
 Imports Finisar.SQLite
 
 Imports System.Timers
+Imports ContractSelector.SearchConstants
 
 
 Partial Public Class frmMultiLegMW

@@ -6,6 +6,7 @@ Imports System.Windows.Controls
 Imports System.Text
 Imports Search
 Imports Utilities
+Imports Constants.General
 
 Partial Public Class frmMultiLegMW
     Inherits GUI.cmpForm

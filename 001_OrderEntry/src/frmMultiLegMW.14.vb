@@ -6,6 +6,7 @@ Imports CommonFrontEnd.Model
 Imports GUI
 Imports CommonDialog
 Imports Infrastructure
+Imports Constants.General
 
 Partial Public Class frmMultiLegMW
     Inherits cmpForm

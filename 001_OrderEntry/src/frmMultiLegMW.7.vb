@@ -14,6 +14,7 @@ Imports Infrastructure.Interface
 Imports RecordSplitter
 Imports BroadcastReceiver
 Imports MultiLegMW
+Imports ContractSelector.SearchConstants
 
 #End Region
 

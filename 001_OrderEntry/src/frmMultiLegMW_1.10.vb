@@ -15,6 +15,8 @@ Imports Finisar.SQLite
 Imports System.Speech.Synthesis
 Imports UserConfiguration
 Imports Infrastructure
+Imports Constants.General
+Imports ContractSelector.SearchConstants
 
 Partial Public Class frmMultiLegMW_1
     Inherits GUI.cmpForm

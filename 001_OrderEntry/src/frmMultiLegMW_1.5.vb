@@ -3,6 +3,7 @@ Imports GUI.Constant
 Imports CommonDialog
 Imports System.Timers
 Imports ZALRORO.LocalMarketWatch
+Imports Constants.SQLiteUtilitySQL
 
 Partial Public Class frmMultiLegMW_1
     Inherits GUI.cmpForm

@@ -7,6 +7,9 @@ Imports Constants.General
 Imports ZALRORO.LocalDb
 Imports ZALRORO
 Imports Infrastructure
+Imports Constants.StockConstants
+Imports GUI.Constants.FilterConstants
+Imports Utilities.ScreensConstants.GeneralConstants
 
 Partial Public Class frmMultiLegMW_1
     Inherits GUI.cmpForm

@@ -9,6 +9,8 @@ Imports UserConfiguration.clsConfig
 Imports UserConfiguration
 Imports CommonDialog
 Imports Infrastructure.Utilities
+Imports Constants.General
+Imports Constants.MessageIdentifiers
 
 Partial Public Class frmMultiLegMW_1
     Inherits GUI.cmpForm

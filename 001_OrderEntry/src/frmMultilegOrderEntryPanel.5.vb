@@ -9,6 +9,7 @@ Imports Constants.OrderBean
 Imports OrderEntry
 Imports ContractSel
 Imports Infrastructure
+Imports Constants.StockConstants
 
 
 Partial Public Class frmMultilegOrderEntryPanel

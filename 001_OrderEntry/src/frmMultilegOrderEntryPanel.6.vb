@@ -1,6 +1,7 @@
 Imports CommonDialog
 Imports Constants
 Imports GUI
+Imports Constants.General
 
 Partial Public Class frmMultilegOrderEntryPanel
     Inherits cmpForm

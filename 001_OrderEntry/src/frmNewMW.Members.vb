@@ -1,23 +1,91 @@
-Partial Public Class frmNewMW
+''' <summary>
+''' Members that the files of frmNewMW use and no file declares.
+''' </summary>
+Partial Class frmNewMW
 
-    ''' <summary>
-    ''' A value of the selected row: its token, exchange id and market id from the row's key, its
-    ''' exchange and market names from those ids, any other field by its name from the row.
-    ''' </summary>
-    Public Function GetValue(ByVal pstrName As String) As Object Implements IBaseForm.GetValue
-        Dim larrKeys As String() = getCurrentKeys()
-        If larrKeys Is Nothing OrElse larrKeys(0) Is Nothing OrElse pstrName Is Nothing Then Return Nothing
-        Dim larrKey As String() = larrKeys(0).Split(Constants.General.KEY_SEPERATOR_CHR)
-        Select Case pstrName.Trim.ToUpper
-            Case "TOKEN" : Return larrKey(0)
-            Case "EXCHANGEID" : Return larrKey(1)
-            Case "MARKETID" : Return larrKey(2)
-            Case "EXCHANGE" : Return ZALRORO.DataHandler.objDataHandler.GetExchangeString(larrKey(1))
-            Case "MARKET" : Return ZALRORO.DataHandler.objDataHandler.GetMarketString(larrKey(2))
-        End Select
-        Dim lobjRow As Object = mainWindow.dataGridViewInVM.SelectedItem
-        Dim lobjProperty As Reflection.PropertyInfo = lobjRow.GetType().GetProperty(pstrName.Trim, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
-        Return If(lobjProperty Is Nothing, Nothing, lobjProperty.GetValue(lobjRow))
+    Friend Const AddRowToMW As String = "AddRowToMW"
+
+    Friend Function checkForMaxScrips() As Boolean
+        Return Nothing
     End Function
+
+    Friend Function ConvertKeyFormat(Optional ByVal p1 As Object = Nothing) As Object
+        Return Nothing
+    End Function
+
+    Friend Sub DataGrid_MouseDoubleClick(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Friend Sub DataGrid_SelectionChanged(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Friend DataGridHelper As Object
+
+    Friend NotInheritable Class DataTypes
+        Public Const ArrayList As String = "ArrayList"
+        Public Const DateTime As String = "DateTime"
+        Public Const [Decimal] As String = "Decimal"
+        Public Const [Integer] As String = "Integer"
+    End Class
+
+    Friend DBRowState As New ArrayList
+
+    Friend Sub DeleteScrip()
+    End Sub
+
+    Friend Sub FillMarketWatch(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Function getCurrentKeys() As Object
+        Return Nothing
+    End Function
+
+    Friend Function GetSelectedKeys() As Object
+        Return Nothing
+    End Function
+
+    Friend IsTemporaryMarketWatch As Boolean
+
+    Friend Sub KeyDownMW(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Friend Const MarketWatchId As String = "MarketWatchId"
+
+    Friend MarketWatchVM As Object
+
+    Friend Sub ObjectIniaitlized(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Friend Sub OpenAutoOrderExcel()
+    End Sub
+
+    Friend Sub OpenChartWindow(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Sub OpenMWInExcelAPI(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Sub SaveScreenSettings(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
+    End Sub
+
+    Friend Sub SaveSymbolSettings(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Sub ScriptSearch(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
+    End Sub
+
+    Friend Sub SendOpenBroadcastMsg()
+    End Sub
+
+    Friend Sub SetMessage(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Sub SetTextForToolStripMenuItems(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
+    End Sub
+
+    Friend Sub Shiftwindows(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend SHOW_HEADER As Object
 
 End Class

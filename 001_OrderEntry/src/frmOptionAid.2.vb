@@ -2,6 +2,7 @@ Imports System.Threading
 Imports CommonDialog
 Imports Infrastructure
 Imports Constants.General
+Imports Utilities.UtilitiesHelper
 
 Partial Public Class frmOptionAid
     Inherits GUI.cmpForm

@@ -1,6 +1,7 @@
 Option Explicit On
 
 Imports CommonDialog
+Imports Constants.General
 
 Partial Public Class frmOrderSlicing
     Inherits GUI.cmpForm

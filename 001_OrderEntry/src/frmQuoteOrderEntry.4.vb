@@ -5,6 +5,8 @@ Imports ZALRORO
 Imports GUI
 Imports System.ComponentModel
 Imports Infrastructure
+Imports Constants.General
+Imports Constants.ScreenFieldBean
 
 #End Region
 

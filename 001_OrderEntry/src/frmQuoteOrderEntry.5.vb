@@ -8,6 +8,7 @@ Imports System.Security.Permissions
 Imports System.Windows.Forms.UserControl
 Imports ContractSelector
 Imports SearchControl
+Imports Utilities.UtilitiesHelper
 
 Partial Public Class frmQuoteOrderEntry
     Inherits cmpForm

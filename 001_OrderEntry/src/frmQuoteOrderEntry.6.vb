@@ -6,6 +6,7 @@ Imports ZALRORO
 Imports Utilities
 Imports Infrastructure
 Imports CommonDialog
+Imports Constants.General
 
 #End Region
 

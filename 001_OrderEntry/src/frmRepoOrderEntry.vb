@@ -5,6 +5,7 @@ Imports GUI.cmpForm
 Imports Constants.General
 Imports Utilities.IntegerTextBox
 Imports Utilities
+Imports GUI.CommonFunctions
 
 ''' <summary>
 ''' Reused dialog for repo orders: AddOrder puts it in Mode 1 (new order) and EditOrder in Mode 2

@@ -6,6 +6,7 @@ Imports System.Text
 Imports HTTPRequestHelper
 Imports CommonDialog
 Imports RecordSplitter
+Imports Constants.General
 
 Public Class frmStarMFBuySell
     Inherits cmpForm

@@ -6,6 +6,7 @@ Imports Utilities
 Imports System.Runtime.InteropServices
 Imports System.Configuration
 Imports System.ComponentModel
+Imports Constants.General
 
 
 #End Region

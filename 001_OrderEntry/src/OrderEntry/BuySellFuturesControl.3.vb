@@ -7,6 +7,7 @@ Imports System.Runtime.InteropServices
 Imports Constants.General
 Imports Utilities
 Imports ZALRORO
+Imports Utilities.ScreensConstants
 
 Namespace OrderEntry
     Partial Public Class BuySellFuturesControl

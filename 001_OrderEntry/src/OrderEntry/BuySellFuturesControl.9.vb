@@ -9,6 +9,7 @@ Imports GenericSocketLibrary
 
 Imports KeyMaps
 Imports Utilities
+Imports Constants.General
 
 Namespace OrderEntry
 Partial Public Class BuySellFuturesControl

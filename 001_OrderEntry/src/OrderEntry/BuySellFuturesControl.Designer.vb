@@ -2,6 +2,7 @@ Imports System.Windows.Forms
 Imports GUI
 Imports Utilities
 Imports ContractSelector
+Imports LoginBackOfficeIdControl
 Namespace OrderEntry
 Partial Public Class BuySellFuturesControl
     Inherits BuySellControlBase

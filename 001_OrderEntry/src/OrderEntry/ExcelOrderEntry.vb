@@ -5,6 +5,9 @@ Imports Constants
 Imports MultiLegMW
 Imports Infrastructure
 Imports Utilities
+Imports Constants.General
+Imports Constants.OrderBean
+Imports Constants.Orders
 
 Namespace OrderEntry
     ''' <summary>

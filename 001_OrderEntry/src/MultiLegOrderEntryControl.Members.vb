@@ -1,0 +1,134 @@
+''' <summary>
+''' Members that the files of MultiLegOrderEntryControl use and no file declares.
+''' </summary>
+Partial Class MultiLegOrderEntryControl
+
+    Friend Const BOLT_USER_VALUE As String = "BOLT_USER_VALUE"
+
+    Friend clstrNoEQD As Object
+
+    Friend WithEvents cmbScrip As New GUI.cmpCombobox
+
+    Friend Const COMMON_CONTRACT As String = "COMMON_CONTRACT"
+
+    Friend Const DisclosedVolume As String = "DisclosedVolume"
+
+    Friend enumLMMFEDealerHoliday As Object
+
+    Friend NotInheritable Class ExpBtnCashBrowse
+        Public Const Controls As String = "Controls"
+    End Class
+
+    Friend Const ExpCutControl As String = "ExpCutControl"
+
+    Friend Const fColon As String = ":"
+
+    Friend Const fDeciDeciZero As String = "fDeciDeciZero"
+
+    Friend Const fDeciZero As String = "fDeciZero"
+
+    Friend Const fDOT As String = "."
+
+    Friend Const fDotDeciDeciZero As String = "fDotDeciDeciZero"
+
+    Friend Const fDotDeciZero As String = "fDotDeciZero"
+
+    Friend Const fINT_ZERO As String = "0"
+
+    Friend Const fLTP As String = "fLTP"
+
+    Friend Const fMinus As String = "-"
+
+    Friend Const fNEWLINECHARS As String = "fNEWLINECHARS"
+
+    Friend Const fPipe As String = "|"
+
+    Friend Const fScripName As String = "fScripName"
+
+    Friend Const fSpreadSuffix As String = "fSpreadSuffix"
+
+    Friend Const fSpreadSymbol As String = "fSpreadSymbol"
+
+    Friend Const fSTR_Empty As String = ""
+
+    Friend Const fSymbol As String = "fSymbol"
+
+    Friend Const fSymbolRoot As String = "fSymbolRoot"
+
+    Friend Const fToken As String = "fToken"
+
+    Friend Const fUnderScore As String = "_"
+
+    Friend Const fZero As String = "0"
+
+    Friend Const GetCombTransactionType As String = "GetCombTransactionType"
+
+    Friend Const GetTxtInstrumentMinQty As String = "GetTxtInstrumentMinQty"
+
+    Friend Const GetTxtInstrumentPortFolBrokerId As String = "GetTxtInstrumentPortFolBrokerId"
+
+    Friend Const GetTxtInstrumentPrice As String = "GetTxtInstrumentPrice"
+
+    Friend Const GetTxtInstrumentQty As String = "GetTxtInstrumentQty"
+
+    Friend gStrMesUp As String = String.Empty
+
+    Friend gStrRateUp As String = String.Empty
+
+    Friend isCDSChangeFromScreens As Boolean
+
+    Friend isCUSChangeFromScreens As Boolean
+
+    Friend isDERChangeFromScreens As Boolean
+
+    Friend Const ISIN_CODE As String = "ISIN_CODE"
+
+    Friend LMMBid As Object() = New Object(99) {}
+
+    Friend NotInheritable Class Market_Commodities
+        Public Const Market As String = "Market"
+    End Class
+
+    Friend NotInheritable Class Market_Currency
+        Public Const Market As String = "Market"
+    End Class
+
+    Friend NotInheritable Class Market_Derivative
+        Public Const Market As String = "Market"
+    End Class
+
+    Friend NotInheritable Class Market_Indices
+        Public Const Market As String = "Market"
+    End Class
+
+    Friend Const MKT_INDICES As String = "MKT_INDICES"
+
+    Friend objLoginDetail As Object
+
+    Friend objUserDetail As Object
+
+    Friend Const Quantity As String = "Quantity"
+
+    Friend Sub SendToServer(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Const SymbolControl4 As String = "SymbolControl4"
+
+    Friend Const SymbolControl5 As String = "SymbolControl5"
+
+    Friend WithEvents txtPrice As New GUI.cmpTextbox
+
+    Friend WithEvents txtQuantity As New GUI.cmpTextbox
+
+    ''' <summary>The exchange and market tables of the user.</summary>
+    Private ReadOnly Property UtilityMember As Utilities.UtilitiesHelper.UtilityEMS
+        Get
+            Return Utilities.UtilitiesHelper.UtilityEMS.GetInstance
+        End Get
+    End Property
+
+    Friend UtilityScriptMember As Object
+
+    Friend Const UtilityUniserialVersionName As String = "UtilityUniserialVersionName"
+
+End Class

@@ -1,0 +1,595 @@
+Namespace OrderEntry
+
+''' <summary>
+''' Members that the files of BuySellCashControl use and no file declares.
+''' </summary>
+Partial Class BuySellCashControl
+
+    Friend Sub AddHandlers()
+    End Sub
+
+    Friend AllMasters As Object
+
+    Friend Const APPLICATION_FORM_TEXT_MULTI_LEG As String = "APPLICATION_FORM_TEXT_MULTI_LEG"
+
+    Friend ARB_OrderRefID As Object
+
+    Friend AVGVAL As Object
+
+    Friend BACKOFFICEIDVAL As String = String.Empty
+
+    Friend Const BOOK_TYPE_NORMAL As String = "BOOK_TYPE_NORMAL"
+
+    Friend BROADCAST_RECEIVER As Object
+
+    Friend WithEvents btnBack As New GUI.cmpButton
+
+    Friend WithEvents btnBackOfficeRefId As New GUI.cmpButton
+
+    Friend WithEvents btnBuy As New GUI.cmpButton
+
+    Friend WithEvents btnBuySell As New GUI.cmpButton
+
+    Friend Sub CheckSelectProType()
+    End Sub
+
+    Friend WithEvents chkEnquiry As New GUI.cmpCheckbox
+
+    Friend Sub ClearFields(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Const CloseBracketString As String = "CloseBracketString"
+
+    Friend WithEvents cmbBackOffice As New GUI.cmpCombobox
+
+    Friend ReadOnly Property cmbBackOfficeId As GUI.cmpCombobox
+        Get
+            Return cmbBackOffice
+        End Get
+    End Property
+
+    Friend ReadOnly Property cmbBookType As GUI.cmpCombobox
+        Get
+            Return cboBookType
+        End Get
+    End Property
+
+    Friend WithEvents cmbBroker_Trader As New GUI.cmpCombobox
+
+    Friend WithEvents cmbClientOrPro As New GUI.cmpCombobox
+
+    Friend ReadOnly cmbClientType_Control As New GUI.cmpCombobox
+
+    Friend ReadOnly Property cmbClientType As GUI.cmpCombobox
+        Get
+            Return cmbClientType_Control
+        End Get
+    End Property
+
+    Friend WithEvents cmbCPCodeArea As New GUI.cmpCombobox
+
+    Friend WithEvents cmbDay As New GUI.cmpCombobox
+
+    Friend WithEvents cmbDelivery As New GUI.cmpCombobox
+
+    Friend ReadOnly Property cmbExchange As GUI.cmpCombobox
+        Get
+            Return cboExchange
+        End Get
+    End Property
+
+    Friend WithEvents cmbInstrument As New GUI.cmpCombobox
+
+    Friend WithEvents cmbMarket As New GUI.cmpCombobox
+
+    Friend WithEvents cmbMarketSegmentList As New GUI.cmpCombobox
+
+    Friend ReadOnly cmbName_Control As New GUI.cmpCombobox
+
+    Friend ReadOnly Property cmbName As GUI.cmpCombobox
+        Get
+            Return cmbName_Control
+        End Get
+    End Property
+
+    Friend WithEvents cmbOrderDetails As New GUI.cmpCombobox
+
+    Friend ReadOnly cmbOrderType_Control As New GUI.cmpCombobox
+
+    Friend ReadOnly Property cmbOrderType As GUI.cmpCombobox
+        Get
+            Return cmbOrderType_Control
+        End Get
+    End Property
+
+    Friend Sub cmbOrderType_SelectedIndexChanged(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
+    End Sub
+
+    Friend ReadOnly Property cmbOrdType As GUI.cmpCombobox
+        Get
+            Return cmbOrderType
+        End Get
+    End Property
+
+    Friend WithEvents cmbOrgOrderType As New GUI.cmpCombobox
+
+    Friend Function cmbparticipantCode() As Object
+        Return Nothing
+    End Function
+
+    Friend ReadOnly Property cmbProClient As GUI.cmpCombobox
+        Get
+            Return cboProClient
+        End Get
+    End Property
+
+    Friend ReadOnly cmbProductType_Control As New GUI.cmpCombobox
+
+    Friend ReadOnly Property cmbProductType As GUI.cmpCombobox
+        Get
+            Return cmbProductType_Control
+        End Get
+    End Property
+
+    Friend ReadOnly Property cmbRetention As GUI.cmpCombobox
+        Get
+            Return cboOrderRetentionStatus
+        End Get
+    End Property
+
+    Friend WithEvents cmbScripCode As New GUI.cmpCombobox
+
+    Friend WithEvents cmbScripCodeZALVITRO As New GUI.cmpCombobox
+
+    Friend ReadOnly cmbSeries_Control As New GUI.cmpCombobox
+
+    Friend ReadOnly Property cmbSeries As GUI.cmpCombobox
+        Get
+            Return cmbSeries_Control
+        End Get
+    End Property
+
+    Friend WithEvents cmbSubUserDetails As New GUI.cmpCombobox
+
+    Friend ReadOnly cmbSymbol_Control As New GUI.cmpCombobox
+
+    Friend ReadOnly Property cmbSymbol As GUI.cmpCombobox
+        Get
+            Return cmbSymbol_Control
+        End Get
+    End Property
+
+    Friend WithEvents cmbSymbolNSE As New GUI.cmpCombobox
+
+    Friend WithEvents cmbSymbolZALVITRO As New GUI.cmpCombobox
+
+    Friend WithEvents cmbxBroker As New GUI.cmpCombobox
+
+    Friend ReadOnly Property cmbxExchange As GUI.cmpCombobox
+        Get
+            Return cboExchange
+        End Get
+    End Property
+
+    Friend ReadOnly Property cmbxOrderType As GUI.cmpCombobox
+        Get
+            Return cmbOrderType
+        End Get
+    End Property
+
+    Friend Sub cmpButton_Enter(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Friend Const COMMON_FE_ASPX As String = "COMMON_FE_ASPX"
+
+    Friend COMPANY As String = String.Empty
+
+    Friend CompName As Object
+
+    Friend Const ControlsDecisionTaken As String = "ControlsDecisionTaken"
+
+    Friend CP_CODE_AREA As String = String.Empty
+
+    Friend Sub CreateModifyOrderControlsSettings(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
+    End Sub
+
+    Friend Const CreateOrderWithVariableQuantity As String = "CreateOrderWithVariableQuantity"
+
+    Friend Const CURRENT_KEY_SEPARATER As String = "CURRENT_KEY_SEPARATER"
+
+    ''' <summary>The latest quotes of the broadcast.</summary>
+    Private ReadOnly Property DataProvider As MarketQuotes
+        Get
+            Return MarketQuotes.Instance
+        End Get
+    End Property
+
+    Friend Const DERIVATIVES_SCREEN_FORMS_MULTILEG As String = "DERIVATIVES_SCREEN_FORMS_MULTILEG"
+
+    Friend Const DOUBLE_ZERO As String = "0"
+
+    Friend DTDetails As Object
+
+    Friend Const EMPTY_DATESTRING As String = ""
+
+    Friend Sub EnableTextBoxes(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    ''' <summary>The exchange and market tables of the user.</summary>
+    Private ReadOnly Property EXCHANGE_MARKET_INFO As Utilities.UtilitiesHelper.UtilityEMS
+        Get
+            Return Utilities.UtilitiesHelper.UtilityEMS.GetInstance
+        End Get
+    End Property
+
+    Friend ExchangeManager As Object
+
+    Friend Sub FillOrder()
+    End Sub
+
+    Friend Sub ForceCloseScriptFormInTabbedFormMode(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend ForceFullOrder As Object() = New Object(99) {}
+
+    Friend g_dtInternalCPCodes As Date
+
+    Friend g_strMessageBoxTitle As String = String.Empty
+
+    Friend gblnMKTWATCH As Boolean
+
+    Friend Const GET_BLOCK_DEAL_VALUE As String = "GET_BLOCK_DEAL_VALUE"
+
+    Friend Const GET_BOOK_TYPE_VALUE As String = "GET_BOOK_TYPE_VALUE"
+
+    Friend Const GET_DELIVERY_VALUE As String = "GET_DELIVERY_VALUE"
+
+    Friend Const GET_INSTITUTIONAL_CLIENT_VALUE As String = "GET_INSTITUTIONAL_CLIENT_VALUE"
+
+    Friend Const GET_IOC_VALUE As String = "GET_IOC_VALUE"
+
+    Friend Const GET_USER_ACNT_VALUE As String = "GET_USER_ACNT_VALUE"
+
+    Friend NotInheritable Class GetErrorCode
+        Public Const GET_CLN_ID_RJCTNS As String = "GET_CLN_ID_RJCTNS"
+        Public Const GET_ERR_CHNG_LMT_ID As String = "GET_ERR_CHNG_LMT_ID"
+        Public Const GET_ERR_DEFAULT_PRICE As String = "GET_ERR_DEFAULT_PRICE"
+        Public Const GET_ERR_DLR As String = "GET_ERR_DLR"
+        Public Const GET_ERR_EMPTY_STRING As String = "GET_ERR_EMPTY_STRING"
+        Public Const GET_ERR_FRM_SHW_ERR As String = "GET_ERR_FRM_SHW_ERR"
+        Public Const GET_ERR_NO_MDFCT_ORDR As String = "GET_ERR_NO_MDFCT_ORDR"
+        Public Const GET_ERR_SRVLN_ORDR As String = "GET_ERR_SRVLN_ORDR"
+        Public Const GET_TBL_SEPARATOR As String = "GET_TBL_SEPARATOR"
+    End Class
+
+    Friend Function GetErrorString(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing) As Object
+        Return Nothing
+    End Function
+
+    Friend Const GetExchangeId As String = "GetExchangeId"
+
+    Friend Const GetLongExpiryDateForScript As String = "GetLongExpiryDateForScript"
+
+    Friend Const GetMarketId As String = "GetMarketId"
+
+    Friend Const GetPaddedString As String = "GetPaddedString"
+
+    Friend Const GetSegmentId As String = "GetSegmentId"
+
+    Friend Sub GetTimeAndSalesData()
+    End Sub
+
+    Friend NotInheritable Class GetTxtBackOfficeId
+        Public Const SetTxtBackOfficeId As String = "SetTxtBackOfficeId"
+        Public Const SubUserDetail As String = "SubUserDetail"
+    End Class
+
+    Friend GLOBAL_BUSINESS_LOGIC As Object
+
+    Friend WithEvents grpbxBackOfficeID As New GUI.cmpGroupBox
+
+    Friend Sub InitialiseFromOrderInfo(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Sub InitialiseOrderType(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Sub InitialisePreferenceSettings()
+    End Sub
+
+    Friend Sub InitializeOrderSources()
+    End Sub
+
+    Friend IsDerivativeMarketTrading As Boolean
+
+    Friend IsFromIntraday As Boolean
+
+    Friend IsIVRSLogin As Boolean
+
+    Friend Const IVRS As String = "IVRS"
+
+    Friend WithEvents lblDMA As New GUI.cmpLabel
+
+    Friend m_arrFormHostArray As New ArrayList
+
+    Friend m_blnCloseAfterOrderEntry As Boolean
+
+    Friend m_blnFirstControlFocus As Boolean
+
+    Friend m_blnIsFormTabbed As Boolean
+
+    Friend m_blnIsNeedToClearValues As Boolean
+
+    Friend m_blnShowOrderDetails As Boolean
+
+    Friend ReadOnly Property m_cmbClientType As GUI.cmpCombobox
+        Get
+            Return cmbClientType
+        End Get
+    End Property
+
+    Friend ReadOnly Property m_cmbName As GUI.cmpCombobox
+        Get
+            Return cmbName
+        End Get
+    End Property
+
+    Friend ReadOnly Property m_cmbOrderType As GUI.cmpCombobox
+        Get
+            Return cmbOrderType
+        End Get
+    End Property
+
+    Friend ReadOnly Property m_cmbProductType As GUI.cmpCombobox
+        Get
+            Return cmbProductType
+        End Get
+    End Property
+
+    Friend ReadOnly Property m_cmbSeries As GUI.cmpCombobox
+        Get
+            Return cmbSeries
+        End Get
+    End Property
+
+    Friend ReadOnly Property m_cmbSymbol As GUI.cmpCombobox
+        Get
+            Return cmbSymbol
+        End Get
+    End Property
+
+    Friend m_objMDIParentWindowsForm As Object
+
+    Friend m_objMultiLeg As Object
+
+    Friend m_objScripMaster As Object
+
+    Friend m_strActiveMDIChild As String = String.Empty
+
+    Friend m_strDefaultBackOfficeId As String = String.Empty
+
+    Friend MainApp As Object
+
+    Friend Const MKT_STRING As String = "MKT_STRING"
+
+    Friend Sub ModifyLimitOrder(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Sub OnLogger(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Const OpenBracketBackOfficeID As String = "OpenBracketBackOfficeID"
+
+    Friend Const OpenBracketString As String = "OpenBracketString"
+
+    Friend Const ORDER_DETAILS_EXCHANGE As String = "ORDER_DETAILS_EXCHANGE"
+
+    Friend Const ORDER_DETAILS_SERIES As String = "ORDER_DETAILS_SERIES"
+
+    Friend Const ORDER_DETAILS_SYMBOL As String = "ORDER_DETAILS_SYMBOL"
+
+    Friend Const ORDER_DETAILS_TRIGGER_PRICE As String = "ORDER_DETAILS_TRIGGER_PRICE"
+
+    Friend Const ORDER_DETAILS_VALIDITY_TYPE As String = "ORDER_DETAILS_VALIDITY_TYPE"
+
+    Friend Const ORDER_DETAILS_VOLUME As String = "ORDER_DETAILS_VOLUME"
+
+    Friend Const ORDER_ENTRY_BUY_SELL As String = "ORDER_ENTRY_BUY_SELL"
+
+    Friend Const ORDER_ENTRY_DISCLOSED_QUANTITY As String = "ORDER_ENTRY_DISCLOSED_QUANTITY"
+
+    Friend Const ORDER_ENTRY_PRICE As String = "ORDER_ENTRY_PRICE"
+
+    Friend Const OrderDecisionTaken As String = "OrderDecisionTaken"
+
+    Friend Const OrderEntry_UsingTreeDropDown As String = "OrderEntry_UsingTreeDropDown"
+
+    Friend OrderPrefForDropDown As New ArrayList
+
+    Friend OrderPrefVoiceRecoSetting As Object() = New Object(99) {}
+
+    Friend PRC As Object
+
+    Friend PRICE As String = String.Empty
+
+    Friend Const ProBackOfficeId As String = "ProBackOfficeId"
+
+    Friend QTY As Object
+
+    Friend Sub RefreshOrderControls()
+    End Sub
+
+    Friend Sub ResetOrderControls()
+    End Sub
+
+    Friend Sub RestoreDefaultValues(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend NotInheritable Class ScriptManager
+        Public Const ScriptDetails As String = "ScriptDetails"
+    End Class
+
+    Friend scSymbolSearch As Object
+
+    Friend Const SEGMENT_ID As String = "SEGMENT_ID"
+
+    Friend NotInheritable Class SessionUser
+        Public Const LoginDetails As String = "LoginDetails"
+    End Class
+
+    Friend Sub SetControlTags()
+    End Sub
+
+    Friend Sub SetDefaultControlSettings(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Sub SetOrderDefaults(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Sub SetUserValidityInModifyState()
+    End Sub
+
+    Friend Const ShowCreateAlert As String = "ShowCreateAlert"
+
+    Friend strNULL As String = String.Empty
+
+    Friend SystemSettings As Object
+
+    Friend Const TERM_CPCodeArea As String = "TERM_CPCodeArea"
+
+    Friend NotInheritable Class TradeColumns
+        Public Const BookType As String = "BookType"
+        Public Const Delivery As String = "Delivery"
+        Public Const DisclosedQuantity As String = "DisclosedQuantity"
+        Public Const Price As String = "Price"
+        Public Const TriggerPrice As String = "TriggerPrice"
+        Public Const Volume As String = "Volume"
+    End Class
+
+    Friend TRIGVAL As Object
+
+    Friend WithEvents txtBackOffice As New GUI.cmpTextbox
+
+    Friend WithEvents txtbxBrokerage As New GUI.cmpTextbox
+
+    Friend WithEvents txtbxExchangeCharges As New GUI.cmpTextbox
+
+    Friend WithEvents txtbxTaxes As New GUI.cmpTextbox
+
+    Friend ReadOnly Property txtDisclosedQty As GUI.cmpTextbox
+        Get
+            Return txtDisclosedVolume
+        End Get
+    End Property
+
+    Friend ReadOnly Property txtDisclosedQuantity As GUI.cmpTextbox
+        Get
+            Return txtDisclosedVolume
+        End Get
+    End Property
+
+    Friend ReadOnly Property txtDiscQty As GUI.cmpTextbox
+        Get
+            Return txtDisclosedVolume
+        End Get
+    End Property
+
+    Friend WithEvents txtGroupSeries As New GUI.cmpTextbox
+
+    Friend WithEvents txtLimitPrice As New GUI.cmpTextbox
+
+    Friend ReadOnly Property txtProtetion As GUI.cmpTextbox
+        Get
+            Return txtProtPer
+        End Get
+    End Property
+
+    Friend WithEvents txtProtPer As New GUI.cmpTextbox
+
+    Friend ReadOnly Property txtQty As GUI.cmpTextbox
+        Get
+            Return txtVolume
+        End Get
+    End Property
+
+    Friend ReadOnly txtQuantityDisclose_Control As New GUI.cmpTextbox
+
+    Friend ReadOnly Property txtQuantityDisclose As GUI.cmpTextbox
+        Get
+            Return txtQuantityDisclose_Control
+        End Get
+    End Property
+
+    Friend ReadOnly txtQuantityDiscloseHide_Control As New GUI.cmpTextbox
+
+    Friend ReadOnly Property txtQuantityDiscloseHide As GUI.cmpTextbox
+        Get
+            Return txtQuantityDiscloseHide_Control
+        End Get
+    End Property
+
+    Friend ReadOnly txtReason_Control As New GUI.cmpTextbox
+
+    Friend ReadOnly Property txtReason As GUI.cmpTextbox
+        Get
+            Return txtReason_Control
+        End Get
+    End Property
+
+    Friend WithEvents txtScriptCode As New GUI.cmpTextbox
+
+    Friend WithEvents txtSubBrokerCode As New GUI.cmpTextbox
+
+    Friend txttoken As Object
+
+    Friend WithEvents ucSearch As New Control
+
+    Friend NotInheritable Class UserBuySellSettings
+        Public Const BO_ENTITLED As String = "BO_ENTITLED"
+        Public Const ORDER_PREF_ARRAY_SCRIP_NAME As String = "ORDER_PREF_ARRAY_SCRIP_NAME"
+        Public Const PREF_ACCOUNT As String = "PREF_ACCOUNT"
+        Public Const PREF_BUY_SELL_SPORT As String = "PREF_BUY_SELL_SPORT"
+        Public Const PREF_DEFAULT_ACCOUNT As String = "PREF_DEFAULT_ACCOUNT"
+        Public Const PREF_NOD As String = "PREF_NOD"
+        Public Const REMEMBER_LAST_BO_DTLS As String = "REMEMBER_LAST_BO_DTLS"
+        Public Const REMEMBER_LAST_ORDER_DTLS As String = "REMEMBER_LAST_ORDER_DTLS"
+    End Class
+
+    Friend NotInheritable Class UserInterfaceString
+        Public Const PREF_ACCOUNT As String = "PREF_ACCOUNT"
+    End Class
+
+    Friend Sub ValidateModifyOrder()
+    End Sub
+
+    Friend Const VERTICAL_BAR As String = "VERTICAL_BAR"
+
+    Friend Const VS_FORM_HOST_ABC As String = "VS_FORM_HOST_ABC"
+
+    Friend Const VS_FORM_HOST_SERIES_CTRL As String = "VS_FORM_HOST_SERIES_CTRL"
+
+    Friend Const ZERO_STRING As String = "0"
+
+    Friend Function 퀘() As Object
+        Return Nothing
+    End Function
+
+    Friend Function 퀲() As Object
+        Return Nothing
+    End Function
+
+    Friend Function 큣() As Object
+        Return Nothing
+    End Function
+
+    Friend Function 큨() As Object
+        Return Nothing
+    End Function
+
+    Friend Function 큲() As Object
+        Return Nothing
+    End Function
+
+End Class
+
+End Namespace

@@ -1,0 +1,781 @@
+Namespace OrderEntry
+
+''' <summary>
+''' Members that the files of BuySellFuturesControl use and no file declares.
+''' </summary>
+Partial Class BuySellFuturesControl
+
+    Friend NotInheritable Class ApplicationStartup
+        Public Const Current As String = "Current"
+    End Class
+
+    Friend Sub AssignLabelformodify_OrCopy(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Sub AssignValue(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Sub AttachControlHandlers(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Const BackOfficeId As String = "BackOfficeId"
+
+    Friend Const BackOfficeIdControl As String = "BackOfficeIdControl"
+
+    Friend Const BFO_STOPLOSS_MSG As String = "BFO_STOPLOSS_MSG"
+
+    Friend Sub BindCombobox(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Friend blnGlobalScriptDetailsLoaded As Boolean
+
+    Friend blnUseGlobalScriptDetails As Boolean
+
+    Friend BOLTAuthenticate As Object
+
+    Friend Const BrokersComboBox As String = "BrokersComboBox"
+
+    Friend WithEvents btnBrokerage As New GUI.cmpButton
+
+    Friend WithEvents btnBuySell As New GUI.cmpButton
+
+    Friend NotInheritable Class BuySellFutures
+        Public Const ExchangeLookup As String = "ExchangeLookup"
+        Public Const IsIVRSLogin As String = "IsIVRSLogin"
+        Public Const IsSymbolFromWatchList As String = "IsSymbolFromWatchList"
+        Public Const LeaveQtyBlank As String = ""
+        Public Const MWSnapshot As String = "MWSnapshot"
+        Public Const NO_BACK_OFFICE_ID_REQUIRED As String = "NO_BACK_OFFICE_ID_REQUIRED"
+    End Class
+
+    Friend Sub CancelOrder()
+    End Sub
+
+    Friend WithEvents cbExchanges As New GUI.cmpCombobox
+
+    Friend ReadOnly Property cboExchange As GUI.cmpCombobox
+        Get
+            Return cbExchanges
+        End Get
+    End Property
+
+    Friend WithEvents cboExDestination As New GUI.cmpCombobox
+
+    Friend WithEvents cboExpiry As New GUI.cmpCombobox
+
+    Friend ReadOnly Property cboOrderType As GUI.cmpCombobox
+        Get
+            Return cmbOrderType
+        End Get
+    End Property
+
+    Friend ReadOnly Property cboProductType As GUI.cmpCombobox
+        Get
+            Return cmbProductType
+        End Get
+    End Property
+
+    Friend WithEvents chkbxAtMarket As New GUI.cmpCheckbox
+
+    Friend WithEvents chkGoodTillCancel As New GUI.cmpCheckbox
+
+    Friend Const ClearControls As String = "ClearControls"
+
+    Friend Sub ClearInputFields()
+    End Sub
+
+    Friend Const CLIENT_TYPE As String = "CLIENT_TYPE"
+
+    Friend ClientMaster As Object
+
+    Friend clsBusinessLogic As Object
+
+    Friend WithEvents cmbBackOfficeId As New GUI.cmpCombobox
+
+    Friend WithEvents CmbbxBrnchCde As New GUI.cmpCombobox
+
+    Friend WithEvents CmbbxClntType As New GUI.cmpCombobox
+
+    Friend Const CmbBxExch As String = "CmbBxExch"
+
+    Friend WithEvents CmbbxGtc As New GUI.cmpCombobox
+
+    Friend ReadOnly Property CmbbxOrderType As GUI.cmpCombobox
+        Get
+            Return cmbOrderType
+        End Get
+    End Property
+
+    Friend WithEvents CmbbxPartCode As New GUI.cmpCombobox
+
+    Friend WithEvents CmbbxPrdtType As New GUI.cmpCombobox
+
+    Friend WithEvents cmbDMABrokers As New GUI.cmpCombobox
+
+    Friend ReadOnly Property cmbExchange As GUI.cmpCombobox
+        Get
+            Return cbExchanges
+        End Get
+    End Property
+
+    Friend WithEvents cmbExpiryDate As New GUI.cmpCombobox
+
+    Friend WithEvents cmbExpiryType As New GUI.cmpCombobox
+
+    Friend WithEvents cmbGoodTillCancel As New GUI.cmpCombobox
+
+    Friend WithEvents cmbInstrumentName As New GUI.cmpCombobox
+
+    Friend WithEvents cmbInstrumentType As New GUI.cmpCombobox
+
+    Friend WithEvents cmbInternalCPCode As New GUI.cmpCombobox
+
+    Friend WithEvents cmbIsProFuturesOn As New GUI.cmpCombobox
+
+    Friend WithEvents cmbMarket As New GUI.cmpCombobox
+
+    Friend WithEvents cmbMarketSegment As New GUI.cmpCombobox
+
+    Friend WithEvents cmbOrderType As New GUI.cmpCombobox
+
+    Friend WithEvents cmbParameterOrder As New GUI.cmpCombobox
+
+    Friend WithEvents cmbParticipantCode As New GUI.cmpCombobox
+
+    Friend WithEvents cmbPortfolio As New GUI.cmpCombobox
+
+    Friend WithEvents cmbPriceType As New GUI.cmpCombobox
+
+    Friend WithEvents cmbProClientIndicator As New GUI.cmpCombobox
+
+    Friend WithEvents cmbProdType As New GUI.cmpCombobox
+
+    Friend WithEvents cmbProduct As New GUI.cmpCombobox
+
+    Friend WithEvents cmbProductType As New GUI.cmpCombobox
+
+    Friend WithEvents cmbProductTypes As New GUI.cmpCombobox
+
+    Friend WithEvents cmbSearchBackOfficeId As New GUI.cmpCombobox
+
+    Friend WithEvents cmbSqOff As New GUI.cmpCombobox
+
+    Friend WithEvents cmbSubUser As New GUI.cmpCombobox
+
+    Friend WithEvents cmbValidity As New GUI.cmpCombobox
+
+    Friend WithEvents cmbValidityDate As New GUI.cmpCombobox
+
+    Friend cmdClear As Object
+
+    Friend cmdSend As Object
+
+    Friend Sub CntrlSelector(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Friend Const ComboExpiry_SelectedIndexChanged As String = "ComboExpiry_SelectedIndexChanged"
+
+    Friend Const ComboInstrumentName_SelectedIndexChanged As String = "ComboInstrumentName_SelectedIndexChanged"
+
+    Friend Sub ComboSettlements_SelectedIndexChanged(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
+    End Sub
+
+    Friend NotInheritable Class CommonObjects
+        Public Const EMS As String = "EMS"
+    End Class
+
+    Friend CONSPLUS As Object
+
+    Friend Const constZeroDecimalDigits As String = "constZeroDecimalDigits"
+
+    Friend ContractControl As Object
+
+    Friend currentContract As Object
+
+    Friend Function CurrentDepthControl() As Object
+        Return Nothing
+    End Function
+
+    Friend dataSender As Object
+
+    Friend DatePickerGtd As Object
+
+    Friend WithEvents ddcCPCode As New GUI.cmpCombobox
+
+    Friend ReadOnly Property ddcExchange As GUI.cmpCombobox
+        Get
+            Return cbExchanges
+        End Get
+    End Property
+
+    Friend NotInheritable Class DefaultFocus
+        Public Const AddToWatchList As String = "AddToWatchList"
+        Public Const BackOfficeId As String = "BackOfficeId"
+        Public Const Price As String = "Price"
+        Public Const StopLoss As String = "StopLoss"
+        Public Const Volume As String = "Volume"
+    End Class
+
+    Friend Const DefaultValueString As String = "DefaultValueString"
+
+    Friend Sub DetachControlHandlers(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Const DISPLAY_MEMBER As String = "DISPLAY_MEMBER"
+
+    Friend WithEvents dtpExpiryDate As New DateTimePicker
+
+    Friend Sub EmptyPriceQtyField()
+    End Sub
+
+    Friend EMS As Object
+
+    Friend Const ENABLE_INTRADAY As String = "ENABLE_INTRADAY"
+
+    Friend Sub enableControls(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Sub EnableDisablePanel(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
+    End Sub
+
+    Friend Sub EnableOrderTypeControls(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend WithEvents Equity_tsDropDown As New GUI.cmpCombobox
+
+    Friend Equity_tsExchange As Object
+
+    Friend Const ExchangeComboBox As String = "ExchangeComboBox"
+
+    Friend Const ExpirySrike_Click As String = "ExpirySrike_Click"
+
+    Friend Sub FillRETCombo(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
+    End Sub
+
+    Friend fn_EMS As Object
+
+    Friend fn_Form As Object
+
+    Friend fn_Order As Object
+
+    Friend fn_Series As Object
+
+    Friend frmMain As Object
+
+    Friend Function GenerateBasePrice() As Object
+        Return Nothing
+    End Function
+
+    Friend Function GenerateBasePrice_NA() As Object
+        Return Nothing
+    End Function
+
+    Friend Function Generateend() As Object
+        Return Nothing
+    End Function
+
+    Friend Function Generatelotsize() As Object
+        Return Nothing
+    End Function
+
+    Friend Function GenerateLTP() As Object
+        Return Nothing
+    End Function
+
+    Friend Function GenerateLTP_NA() As Object
+        Return Nothing
+    End Function
+
+    Friend Function GeneratenetPercentage() As Object
+        Return Nothing
+    End Function
+
+    Friend Function GenerateQuatationUnit() As Object
+        Return Nothing
+    End Function
+
+    Friend Function GenerateQuatationUnitMetric() As Object
+        Return Nothing
+    End Function
+
+    Friend Function GenerateTradingUnit() As Object
+        Return Nothing
+    End Function
+
+    Friend Function GetAmtDiscDescription() As Object
+        Return Nothing
+    End Function
+
+    Friend Function GetBlankString() As Object
+        Return Nothing
+    End Function
+
+    Friend Function GetCurrentScripInfo() As Object
+        Return Nothing
+    End Function
+
+    Friend Const GetExchangeControl As String = "GetExchangeControl"
+
+    Friend Function GetExchangeId(Optional ByVal p1 As Object = Nothing) As Object
+        Return Nothing
+    End Function
+
+    Friend Sub GetFUTOPTInfoForOpt(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Const GetNegoCheckControl As String = "GetNegoCheckControl"
+
+    Friend Const GetOrderPriceTypeControl As String = "GetOrderPriceTypeControl"
+
+    Friend Function GetOrderTypeValue(Optional ByVal p1 As Object = Nothing) As Object
+        Return Nothing
+    End Function
+
+    Friend Function GetOrdTypeAsString(Optional ByVal p1 As Object = Nothing) As Object
+        Return Nothing
+    End Function
+
+    Friend Const GetPriceControl As String = "GetPriceControl"
+
+    Friend Const GetPriceRequestControl As String = "GetPriceRequestControl"
+
+    Friend Function GetQuantityControlName() As Object
+        Return Nothing
+    End Function
+
+    Friend Function GetRetentionCombo() As Object
+        Return Nothing
+    End Function
+
+    Friend Const GetScripCodeControl As String = "GetScripCodeControl"
+
+    Friend Function GetUserLoginDetailProvider() As Object
+        Return Nothing
+    End Function
+
+    Friend Function GetZeroString() As Object
+        Return Nothing
+    End Function
+
+    Friend GLOBAL_OrderCPCodes As Object
+
+    Friend NotInheritable Class GlobalConstants
+        Public Const DEFAULT_ZERO As String = "0"
+        Public Const Day_GoodTillAfter As String = "Day_GoodTillAfter"
+        Public Const HYPEN As String = "HYPEN"
+        Public Const QUESTION_MARK As String = "QUESTION_MARK"
+    End Class
+
+    Friend Sub GrpContract_Leave(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
+    End Sub
+
+    Friend Const GUI_FRM_COL_SETTING_RESET As String = "GUI_FRM_COL_SETTING_RESET"
+
+    Friend GUIMain As Object
+
+    Friend Const HandleDerivativesOptionChain As String = "HandleDerivativesOptionChain"
+
+    Friend HashMap As Hashtable = New Hashtable
+
+    Friend htOrderPreferences As Object() = New Object(99) {}
+
+    Friend Const InitialisePage As String = "InitialisePage"
+
+    Friend Const INVALID_PRICE_MODIFICATION_MSG As String = "INVALID_PRICE_MODIFICATION_MSG"
+
+    Friend Const INVALID_STOPLOSS_MSG As String = "INVALID_STOPLOSS_MSG"
+
+    Friend Const IS_MODI_ENABLED As String = "IS_MODI_ENABLED"
+
+    Friend kendoGoodTillDate As Object
+
+    Friend Const KEY_MTW As String = "KEY_MTW"
+
+    Friend Const KEY_OPTIONCHAIN As String = "KEY_OPTIONCHAIN"
+
+    Friend Const KEY_QUICKORDER As String = "KEY_QUICKORDER"
+
+    Friend Const KEY_QUOTE_CONTROL As String = "KEY_QUOTE_CONTROL"
+
+    Friend Const Label_QUANTITY_TEXT As String = "Label_QUANTITY_TEXT"
+
+    Friend Const Label_TRADE_VALUE_WITHOUT_BRACK As String = "Label_TRADE_VALUE_WITHOUT_BRACK"
+
+    Friend Sub LaunchonKeyStroke(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend WithEvents lblDisclosedVolume As New GUI.cmpLabel
+
+    Friend lbllotSize As Object
+
+    Friend WithEvents lblPriceDesc As New GUI.cmpLabel
+
+    Friend lbLTP As Boolean
+
+    Friend lbNetChangePercent As Boolean
+
+    Friend lbtxtBackOfficeId As Object
+
+    Friend lgnBackOfficeId As Object
+
+    Friend Const LIMIT_ORDER_CONFIRMATION As String = "LIMIT_ORDER_CONFIRMATION"
+
+    Friend LoginBackOfficeId As Object
+
+    Friend NotInheritable Class LoginInfo
+        Public Const EMS As String = "EMS"
+        Public Const LoginDetails As String = "LoginDetails"
+    End Class
+
+    ''' <summary>The latest quotes of the broadcast.</summary>
+    Private ReadOnly Property MarketWatchHashTable As MarketQuotes
+        Get
+            Return MarketQuotes.Instance
+        End Get
+    End Property
+
+    Friend mdiBoltPlus As Object
+
+    Friend Const MODIFIED_ORDER_TAB As String = "MODIFIED_ORDER_TAB"
+
+    Friend modUtility As Object
+
+    Friend Const MultiLeg As String = "MultiLeg"
+
+    Friend Const MY_ORDERBOOK As String = "MY_ORDERBOOK"
+
+    Friend Const NSE_PRICE As String = "NSE_PRICE"
+
+    Friend objBuySellRowData As Object
+
+    Friend objEMS As Object
+
+    Friend objNameToForm As Object() = New Object(99) {}
+
+    Friend objQuickPlaceOrderWindow As Object
+
+    Friend objScriptDetails As Object
+
+    Friend objUserBusinessLogicInterface As Object
+
+    Friend objUserDetailRowDetails As Object
+
+    Friend NotInheritable Class OrderEntries
+        Public Const FromTo As String = "FromTo"
+        Public Const QuestionMark As String = "QuestionMark"
+        Public Const WantChange As String = "WantChange"
+    End Class
+
+    Friend NotInheritable Class OrderEntryConstants
+        Public Const BUY_BLUE_COLOR As String = "BUY_BLUE_COLOR"
+        Public Const FUNCTION_NAME_FOR_BULKORDER_LOAD_SEARCH As String = "FUNCTION_NAME_FOR_BULKORDER_LOAD_SEARCH"
+        Public Const SELL_RED_COLOR As String = "SELL_RED_COLOR"
+        Public Const SPREAD As String = "SPREAD"
+    End Class
+
+    Friend NotInheritable Class OrderEntryLabels
+        Public Const LBL_SPREAD_BUY As String = "LBL_SPREAD_BUY"
+        Public Const LBL_SPREAD_SELL As String = "LBL_SPREAD_SELL"
+    End Class
+
+    Friend NotInheritable Class OrderEntryMode
+        Public Const ORDER_MODIFY As String = "ORDER_MODIFY"
+    End Class
+
+    Friend NotInheritable Class OrderEntryModeEnum
+        Public Const EnumCancel As String = "EnumCancel"
+        Public Const EnumExecute As String = "EnumExecute"
+        Public Const EnumInsert As String = "EnumInsert"
+    End Class
+
+    Friend NotInheritable Class OrderPrefFieldSequence
+        Public Const BackOfficeId As String = "BackOfficeId"
+        Public Const ClientType As String = "ClientType"
+        Public Const DefaultBackOfficeId As String = "DefaultBackOfficeId"
+        Public Const DefaultDisclosedQualPer As String = "DefaultDisclosedQualPer"
+        Public Const DefaultLotSize As String = "DefaultLotSize"
+        Public Const DefaultOrderRetention As String = "DefaultOrderRetention"
+        Public Const DefaultProtectionPerc As String = "DefaultProtectionPerc"
+        Public Const DefaultQty As String = "DefaultQty"
+        Public Const OrdType As String = "OrdType"
+        Public Const ProClient As String = "ProClient"
+        Public Const ProClientId As String = "ProClientId"
+        Public Const ProductType As String = "ProductType"
+    End Class
+
+    Friend Sub OrderSentHandler(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Friend NotInheritable Class PinFrameWork
+        Public Const MyTextData As String = "MyTextData"
+        Public Const SubSelectedUserID As String = "SubSelectedUserID"
+        Public Const SubUserBackOfficeId As String = "SubUserBackOfficeId"
+        Public Const SubUserDetail As String = "SubUserDetail"
+    End Class
+
+    Friend PlusOrderEntryData As Object
+
+    Friend WithEvents pnlTriggerPrice As New GUI.cmpPanel
+
+    Friend NotInheritable Class PreferenceType
+        Public Const QtyPlusPercent As String = "QtyPlusPercent"
+    End Class
+
+    Friend QuantityPlusPercentTextBox As Object
+
+    Friend QuantityTextBox As Object
+
+    Friend Const QUEST_PLACE_ORDER As String = "QUEST_PLACE_ORDER"
+
+    ''' <summary>The latest quotes of the broadcast.</summary>
+    Private ReadOnly Property QuoteUtils As MarketQuotes
+        Get
+            Return MarketQuotes.Instance
+        End Get
+    End Property
+
+    ''' <summary>The exchange and market tables of the user.</summary>
+    Private ReadOnly Property QuoteUtilsNew As Utilities.UtilitiesHelper.UtilityEMS
+        Get
+            Return Utilities.UtilitiesHelper.UtilityEMS.GetInstance
+        End Get
+    End Property
+
+    Friend Sub RadiobuttonCheckedChanged(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Sub RegisterControls(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Const REMEMBER_LAST_ORDERTYPE As String = "REMEMBER_LAST_ORDERTYPE"
+
+    Friend Const REMEMBER_LAST_ORDERTYPE_TEXT As String = "REMEMBER_LAST_ORDERTYPE_TEXT"
+
+    Friend Sub ResetOnSymbolChange()
+    End Sub
+
+    Friend Const ROLLOVER_SUFFIX As String = "ROLLOVER_SUFFIX"
+
+    Friend Const ScripInfo As String = "ScripInfo"
+
+    Friend NotInheritable Class ScriptCode
+        Public Const Symbol As String = "Symbol"
+    End Class
+
+    Friend Sub SetClientType()
+    End Sub
+
+    Friend Sub SetControlState(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Const SetDisclosedQuantityIndex As String = "SetDisclosedQuantityIndex"
+
+    Friend Sub setDisplayDetails()
+    End Sub
+
+    Friend Const SetEqtyTextBox As String = "SetEqtyTextBox"
+
+    Friend Sub SetExchangeMarket(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
+    End Sub
+
+    Friend Sub SetFirstTimeFlag(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Sub SetOrderPrefrences()
+    End Sub
+
+    Friend Sub SetOrdTypeBasedOnExchSegment(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
+    End Sub
+
+    Friend Sub SetupCreditCRDR()
+    End Sub
+
+    Friend Sub ShowSubUser()
+    End Sub
+
+    Friend strCurrentKey As String = String.Empty
+
+    Friend ReadOnly Property tbDiscQty As GUI.cmpTextbox
+        Get
+            Return txtDisclosedVolume
+        End Get
+    End Property
+
+    Friend ReadOnly Property tbPrice As GUI.cmpTextbox
+        Get
+            Return txtPrice
+        End Get
+    End Property
+
+    Friend WithEvents tbProtection As New GUI.cmpTextbox
+
+    Friend WithEvents tbTrgPrice As New GUI.cmpTextbox
+
+    Friend ReadOnly Property tbTriggerPrice As GUI.cmpTextbox
+        Get
+            Return tbTrgPrice
+        End Get
+    End Property
+
+    Friend WithEvents txtBackOfficeId As New GUI.cmpTextbox
+
+    Friend WithEvents txtBoxDisclosedQuantity As New GUI.cmpTextbox
+
+    Friend WithEvents txtBoxLots As New GUI.cmpTextbox
+
+    Friend WithEvents txtBoxQuantity As New GUI.cmpTextbox
+
+    Friend WithEvents TxtBxDQty As New GUI.cmpTextbox
+
+    Friend WithEvents TxtBxGtd As New GUI.cmpTextbox
+
+    Friend ReadOnly Property TxtBxPrice As GUI.cmpTextbox
+        Get
+            Return txtPrice
+        End Get
+    End Property
+
+    Friend ReadOnly Property TxtBxProtection As GUI.cmpTextbox
+        Get
+            Return tbProtection
+        End Get
+    End Property
+
+    Friend ReadOnly Property TxtBxQty As GUI.cmpTextbox
+        Get
+            Return txtQuantity
+        End Get
+    End Property
+
+    Friend ReadOnly Property TxtBxRemarks As GUI.cmpTextbox
+        Get
+            Return txtRemarks
+        End Get
+    End Property
+
+    Friend TxtbxTrigPrice As Object
+
+    Friend WithEvents txtCoverOrderPrice As New GUI.cmpTextbox
+
+    Friend ReadOnly Property txtDisclosedQty As GUI.cmpTextbox
+        Get
+            Return txtDisclosedVolume
+        End Get
+    End Property
+
+    Friend ReadOnly Property txtDisclosedQuantity As GUI.cmpTextbox
+        Get
+            Return txtDisclosedVolume
+        End Get
+    End Property
+
+    Friend WithEvents txtDisclosedVolume As New GUI.cmpTextbox
+
+    Friend ReadOnly Property txtDiscQty As GUI.cmpTextbox
+        Get
+            Return txtDisclosedVolume
+        End Get
+    End Property
+
+    Friend WithEvents txtGoodTillDate As New GUI.cmpTextbox
+
+    Friend WithEvents txtMarketProtection As New GUI.cmpTextbox
+
+    Friend WithEvents txtMinFillVolume As New GUI.cmpTextbox
+
+    Friend Sub txtPrice_TextChanged(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Friend WithEvents txtProtectionPercentage As New GUI.cmpTextbox
+
+    Friend ReadOnly Property txtQty As GUI.cmpTextbox
+        Get
+            Return txtQuantity
+        End Get
+    End Property
+
+    Friend WithEvents txtQuantity As New GUI.cmpTextbox
+
+    Friend WithEvents txtRemarks As New GUI.cmpTextbox
+
+    Friend WithEvents txtSearchBackOfficeId As New GUI.cmpTextbox
+
+    Friend ReadOnly Property txtStoploss As GUI.cmpTextbox
+        Get
+            Return tbTrgPrice
+        End Get
+    End Property
+
+    Friend WithEvents txtSymbol As New GUI.cmpTextbox
+
+    Friend WithEvents txtTotalOrderValue As New GUI.cmpTextbox
+
+    Friend ReadOnly Property txtTriggerPrice As GUI.cmpTextbox
+        Get
+            Return tbTrgPrice
+        End Get
+    End Property
+
+    Friend WithEvents txtTriggerPriceFO As New GUI.cmpTextbox
+
+    Friend WithEvents txtTrigPrice As New GUI.cmpTextbox
+
+    Friend txtupcase As Object
+
+    Friend WithEvents txtUserComments As New GUI.cmpTextbox
+
+    Friend ReadOnly Property txtVolume As GUI.cmpTextbox
+        Get
+            Return txtQuantity
+        End Get
+    End Property
+
+    Friend UIConstants As Object
+
+    Friend Const USE_IN_PRO_MODE As String = "USE_IN_PRO_MODE"
+
+    Friend Const USER_SUB_ID As String = "USER_SUB_ID"
+
+    ''' <summary>The latest quotes of the broadcast.</summary>
+    Private ReadOnly Property UtilityGetPriceFromRows As MarketQuotes
+        Get
+            Return MarketQuotes.Instance
+        End Get
+    End Property
+
+    Friend UtilityOrderDetails As Object
+
+    Friend Sub ValidateFuturesOptionsOrder()
+    End Sub
+
+    Friend Const VALIDATION_BANNED_QUERY_MSG As String = "VALIDATION_BANNED_QUERY_MSG"
+
+    Friend Const VOLUME As String = "VOLUME"
+
+    Friend Const VSAtMKT_COMMPRICE_FORMAT0 As String = "VSAtMKT_COMMPRICE_FORMAT0"
+
+    Friend Const VSAtMKT_COMMPRICE_FORMAT1 As String = "VSAtMKT_COMMPRICE_FORMAT1"
+
+    Friend Const VSAtMKT_COMMPRICE_FORMAT2 As String = "VSAtMKT_COMMPRICE_FORMAT2"
+
+    Friend Const VSAtMKT_CURPRICE As String = "VSAtMKT_CURPRICE"
+
+    Friend WithEvents 쿼 As New GUI.cmpCombobox
+
+    Friend 퀏 As Object
+
+    Friend 퀐 As Object
+
+    Friend 퀲 As Object
+
+    Friend 퀵 As Object
+
+    Friend 큣 As Object
+
+    Friend 큱 As Object
+
+    Friend 큲 As Object
+
+End Class
+
+End Namespace

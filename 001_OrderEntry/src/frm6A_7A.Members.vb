@@ -1,0 +1,57 @@
+''' <summary>
+''' Members that the files of frm6A_7A use and no file declares.
+''' </summary>
+Partial Class frm6A_7A
+
+    Friend NotInheritable Class ActualTrade
+        Public Const TradeConstants As String = "TradeConstants"
+    End Class
+
+    Friend BOWeb As Object
+
+    Friend NotInheritable Class DropDownCombo
+        Public Const OATS_Cust_Type_Institutional As String = "OATS_Cust_Type_Institutional"
+        Public Const OATS_Cust_Type_Retail_Text As String = "OATS_Cust_Type_Retail_Text"
+    End Class
+
+    Friend NotInheritable Class DropDownContract
+        Public Const AllOrNone As String = "AllOrNone"
+    End Class
+
+    Friend NotInheritable Class GeneralInformation
+        Public Const ACCOUNT_NO As String = "ACCOUNT_NO"
+        Public Const ACTION_CODE As String = "ACTION_CODE"
+        Public Const BRANCH_CODE As String = "BRANCH_CODE"
+        Public Const BROKER_ID As String = "BROKER_ID"
+        Public Const CONTRACT_NO As String = "CONTRACT_NO"
+        Public Const CUSTODIAN_TRADER_ID As String = "CUSTODIAN_TRADER_ID"
+        Public Const CUST_CODE As String = "CUST_CODE"
+        Public Const NOT_AVAILABLE_FOR_TRADING As String = "NOT_AVAILABLE_FOR_TRADING"
+        Public Const NSE_SEGMENT_TAG As String = "NSE_SEGMENT_TAG"
+        Public Const OATS_CUST_TYPE As String = "OATS_CUST_TYPE"
+        Public Const OATS_ORIG_ORD As String = "OATS_ORIG_ORD"
+        Public Const ORDER_NO As String = "ORDER_NO"
+        Public Const ORDER_SERIAL_NO As String = "ORDER_SERIAL_NO"
+        Public Const SHARE_HOLDER_CODE As String = "SHARE_HOLDER_CODE"
+        Public Const SYMBOL As String = "SYMBOL"
+        Public Const TOKEN As String = "TOKEN"
+        Public Const TRADER_ID As String = "TRADER_ID"
+    End Class
+
+    Friend NotInheritable Class RadioOptions
+        Public Const N As String = "N"
+        Public Const Y As String = "Y"
+    End Class
+
+    Friend Const Segment As String = "Segment"
+
+    Friend NotInheritable Class TradeConstants
+        Public Const Order As String = "Order"
+    End Class
+
+    Friend NotInheritable Class TransactionType
+        Public Const Market_Buy As String = "Market_Buy"
+        Public Const Market_Sell As String = "Market_Sell"
+    End Class
+
+End Class

@@ -1,0 +1,141 @@
+''' <summary>
+''' Members that the files of frmDeptOrderEntryPanel use and no file declares.
+''' </summary>
+Partial Class frmDeptOrderEntryPanel
+
+    Friend NotInheritable Class BaseSettlementType
+        Public Const T0 As String = "T0"
+        Public Const T1 As String = "T1"
+        Public Const T2 As String = "T2"
+    End Class
+
+    Friend Const CascadingCombosDeptOrderSide As String = "CascadingCombosDeptOrderSide"
+
+    Friend WithEvents chkCode As New GUI.cmpCheckbox
+
+    Friend WithEvents cmbEnterClientType As New GUI.cmpCombobox
+
+    Friend WithEvents cmbEnterISIN As New GUI.cmpCombobox
+
+    Friend WithEvents cmbEnterMarket As New GUI.cmpCombobox
+
+    Friend WithEvents cmbEnterSecurity As New GUI.cmpCombobox
+
+    Friend WithEvents cmbOrderRetentionStatus As New GUI.cmpCombobox
+
+    Friend ReadOnly Property cmbSettlementType As GUI.cmpCombobox
+        Get
+            Return cboSettlementType
+        End Get
+    End Property
+
+    Friend cntrlLoginBackOfficeId As Object
+
+    Friend NotInheritable Class DearlingDeskTools
+        Public Const DearlingDeskTools As String = "DearlingDeskTools"
+    End Class
+
+    Friend NotInheritable Class DebtSegment
+        Public Const Retail As String = "Retail"
+        Public Const Wholesale As String = "Wholesale"
+    End Class
+
+    Friend NotInheritable Class DebtStandard
+        Public Const ArithmeticMean As String = "ArithmeticMean"
+        Public Const ExternalIRR As String = "ExternalIRR"
+        Public Const IPZCB As String = "IPZCB"
+        Public Const T0 As String = "T0"
+        Public Const T1 As String = "T1"
+        Public Const T2 As String = "T2"
+    End Class
+
+    Friend DeptOrderBuySell As Object
+
+    Friend WithEvents dtpDateTime As New DateTimePicker
+
+    Friend Function GetOrderKey() As Object
+        Return Nothing
+    End Function
+
+    Friend groupboxCoupon As Object
+
+    Friend Const HidePanel As String = "HidePanel"
+
+    Friend NotInheritable Class Labels
+        Public Const CouponRate As String = "CouponRate"
+        Public Const ZeroCoupon As String = "0"
+    End Class
+
+    Friend WithEvents lblCoupon As New GUI.cmpLabel
+
+    Friend WithEvents lblEstYieldtoMaturityPercent As New GUI.cmpLabel
+
+    Friend WithEvents lblOrderSide As New GUI.cmpLabel
+
+    Friend NotInheritable Class Literals
+        Public Const Compra As String = "Compra"
+        Public Const Modificacion As String = "Modificacion"
+        Public Const Retail As String = "Retail"
+        Public Const Venta As String = "Venta"
+        Public Const Wholesale As String = "Wholesale"
+    End Class
+
+    Friend NotInheritable Class Messages
+        Public Const ACCRDINTSR_PRC_EMP As String = "ACCRDINTSR_PRC_EMP"
+        Public Const BACKOFFCI_CNT_EMPTY As String = ""
+        Public Const DSCLS_VLMGRT_VLM As String = "DSCLS_VLMGRT_VLM"
+        Public Const ENTER_PRICE_MULTIPLE_FACEVALUE As String = "ENTER_PRICE_MULTIPLE_FACEVALUE"
+        Public Const ESTIAMTED_CNSDRTN_EMP As String = "ESTIAMTED_CNSDRTN_EMP"
+        Public Const ESTIMATED_YIELDMATURITY_EMP As String = "ESTIMATED_YIELDMATURITY_EMP"
+        Public Const NG_CDG As String = "NG_CDG"
+        Public Const PRICE_LESS_FACEVALUE As String = "PRICE_LESS_FACEVALUE"
+        Public Const PRICE_MODULO_ERROR As String = "PRICE_MODULO_ERROR"
+        Public Const PRICE_MULTIPLE_FACEVALUE As String = "PRICE_MULTIPLE_FACEVALUE"
+    End Class
+
+    Friend NotInheritable Class MessageType
+        Public Const SystemMessage As String = "SystemMessage"
+    End Class
+
+    Friend Const RequestSequenceNumber As String = "RequestSequenceNumber"
+
+    Friend NotInheritable Class Reserve
+        Public Const CARACTER_ENTER_LOWER As String = "CARACTER_ENTER_LOWER"
+    End Class
+
+    Friend Const ResetSequenceNumber As String = "ResetSequenceNumber"
+
+    Friend Const SetMarket As String = "SetMarket"
+
+    Friend Const SetRetentionDate As String = "SetRetentionDate"
+
+    Friend SkipBackColorOverride As Object
+
+    Friend SkipForeColorOverride As Object
+
+    Friend NotInheritable Class TradeMode
+        Public Const Add As String = "Add"
+        Public Const Edit As String = "Edit"
+    End Class
+
+    Friend WithEvents txtACI As New GUI.cmpTextbox
+
+    Friend WithEvents txtDisclosedNomValue As New GUI.cmpTextbox
+
+    Friend WithEvents txtDisponible As New GUI.cmpTextbox
+
+    Friend WithEvents txtEnterPrice As New GUI.cmpTextbox
+
+    Friend WithEvents txtEstConsideration As New GUI.cmpTextbox
+
+    Friend WithEvents txtEstYieldtoMaturityPercent As New GUI.cmpTextbox
+
+    Friend WithEvents txtNegClient As New GUI.cmpTextbox
+
+    Friend WithEvents txtStockFaceValue As New GUI.cmpTextbox
+
+    Friend NotInheritable Class Validation
+        Public Const VALID As String = "VALID"
+    End Class
+
+End Class

@@ -1,0 +1,18 @@
+''' <summary>
+''' Members that the files of frmELRANIXStocks use and no file declares.
+''' </summary>
+Partial Class frmELRANIXStocks
+
+    Friend Const APP_URL_PROTOCOLE As String = "APP_URL_PROTOCOLE"
+
+    Friend Const APP_URL_PROTOCOLE_TEST As String = "APP_URL_PROTOCOLE_TEST"
+
+    Friend gblnDeployAtClient As Boolean
+
+    Friend GlobalMembers As Object
+
+    Friend gWebLogin As Object
+
+    Friend Const WEB_SERVER_URL_PATH As String = "WEB_SERVER_URL_PATH"
+
+End Class

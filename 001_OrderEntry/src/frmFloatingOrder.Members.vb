@@ -1,0 +1,32 @@
+''' <summary>
+''' Members that the files of frmFloatingOrder use and no file declares.
+''' </summary>
+Partial Class frmFloatingOrder
+
+    Friend Sub BringMainWindowToFront(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Sub BringWindowToFront(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend mblnIsLiteIntegrated As Boolean
+
+    Friend mblnIsProIntegrated As Boolean
+
+    Friend mblnPopShow As Boolean
+
+    Friend mblnSystemInfo As Boolean
+
+    Friend mstrActiveWindow As String = String.Empty
+
+    Friend objConfig As Object
+
+    Friend objMDImain As Object
+
+    Friend objSnapQuoteWindow As Object
+
+    Friend objUserConfiguration As Object
+
+    Friend objUserWindowSettings As Object
+
+End Class

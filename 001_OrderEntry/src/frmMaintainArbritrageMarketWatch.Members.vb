@@ -1,0 +1,74 @@
+''' <summary>
+''' Members that the files of frmMaintainArbritrageMarketWatch use and no file declares.
+''' </summary>
+Partial Class frmMaintainArbritrageMarketWatch
+
+    Friend _StrMWNAME As String = String.Empty
+
+    Friend Const BLANK_STRING As String = ""
+
+    Friend callXMLServerAndGetData As Object() = New Object(99) {}
+
+    Friend clsutilli As Object
+
+    Friend connTypeLbl As Object
+
+    Friend Const constEXCHANGE As String = "constEXCHANGE"
+
+    Friend Const constMARKET As String = "constMARKET"
+
+    Friend Const constPutOpp As String = "constPutOpp"
+
+    Friend FORMULACODE As Object
+
+    Friend fromExchange As Object
+
+    Friend fromStrike As Object
+
+    Friend Function GetOpenForm(Optional ByVal p1 As Object = Nothing) As Object
+        Return Nothing
+    End Function
+
+    Friend gstrCommaSeperator As String = String.Empty
+
+    Friend isLocalDB As Boolean
+
+    Friend WithEvents lblCall As New GUI.cmpLabel
+
+    Friend Const LegBase As String = "LegBase"
+
+    Friend WithEvents lvwFormulaColumnsBase As New ListView
+
+    Friend Const MarketWatchNameCannotBeBlank As String = ""
+
+    Friend Const MaxUserMarketWatch As String = "MaxUserMarketWatch"
+
+    Friend Const MultiLegMWF_Splitter As String = "MultiLegMWF_Splitter"
+
+    Friend muserData As Object
+
+    Friend myMessageCaption As Object
+
+    Friend noOfLegLbl As Object
+
+    Friend PrincapleBackOffice As Object
+
+    Friend strId_Caps As String = String.Empty
+
+    Friend strName_Captial As String = String.Empty
+
+    Friend Const TempMarketWatchCollection As String = "TempMarketWatchCollection"
+
+    Friend toCombo As Object
+
+    Friend toExchangeCombo As Object
+
+    Friend toMarket As Object
+
+    Friend WithEvents txtNoOfLegsBase As New GUI.cmpTextbox
+
+    Friend UserMarketWatchCollection As New ArrayList
+
+    Friend UserMarketWatchCount As Object
+
+End Class

@@ -1,0 +1,769 @@
+''' <summary>
+''' Members that the files of frmMultiLegMW_1 use and no file declares.
+''' </summary>
+Partial Class frmMultiLegMW_1
+
+    Friend _initMultilegMarketWatchOnLoginFlag As Object
+
+    Friend _MKTWTCH_IntCalculationDigits As Object
+
+    Friend _OT_ED_Value As Object
+
+    Friend AppGlobals As Object
+
+    Friend Const BLANK_STRING As String = ""
+
+    Friend blnSaveNormalMarketWatchCounter As Boolean
+
+    Friend BoltPlusApp As Object
+
+    Friend Const CHK_GLOBALS_ENTRIES As String = "CHK_GLOBALS_ENTRIES"
+
+    Friend Sub ClearListnerKeys(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Const CloseProcessText As String = "CloseProcessText"
+
+    Friend Sub CloseWindow(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Shared clsOrderBook As Object
+
+    Friend WithEvents cmautoHide As New GUI.cmpCheckbox
+
+    Friend WithEvents cmautoHide1 As New GUI.cmpCheckbox
+
+    Friend Const CMB_MARKETDETPH As String = "CMB_MARKETDETPH"
+
+    Friend Const CMMarketSegment As String = "CMMarketSegment"
+
+    Friend Const COLUMN_HEADER_BLUE As String = "COLUMN_HEADER_BLUE"
+
+    Friend Const COLUMN_HEADER_GREEN As String = "COLUMN_HEADER_GREEN"
+
+    Friend Const COLUMN_HEADER_RED As String = "COLUMN_HEADER_RED"
+
+    Friend NotInheritable Class ConfigSettingVariables
+        Public Const CallSnapShortOnly As String = "CallSnapShortOnly"
+        Public Const IsAmendOrderFlag As String = "IsAmendOrderFlag"
+        Public Const IsNewUserSettingsTable As String = "IsNewUserSettingsTable"
+        Public Const IsPriceParamFile As String = "IsPriceParamFile"
+    End Class
+
+    Friend ConInfo As Object
+
+    Friend Conn As Object
+
+    Friend Const conNULL_TEXT As String = "conNULL_TEXT"
+
+    Friend Const CONST_ADD_ROW_CAPTION As String = "CONST_ADD_ROW_CAPTION"
+
+    Friend Const CONST_ADD_SCRIP_CAPTION As String = "CONST_ADD_SCRIP_CAPTION"
+
+    Friend Const CONST_BLANK As String = ""
+
+    Friend Const CONST_BOADCAST_MARKETWATCH_CLOSE As String = "CONST_BOADCAST_MARKETWATCH_CLOSE"
+
+    Friend Const CONST_BOADCAST_MARKETWATCH_CLOSE_CHANGE As String = "CONST_BOADCAST_MARKETWATCH_CLOSE_CHANGE"
+
+    Friend Const CONST_BOADCAST_MARKETWATCH_OPEN As String = "CONST_BOADCAST_MARKETWATCH_OPEN"
+
+    Friend Const CONST_COMMENT12 As String = "CONST_COMMENT12"
+
+    Friend Const CONST_CUSTOM_EXCHANGE As String = "CONST_CUSTOM_EXCHANGE"
+
+    Friend Const CONST_CUSTOM_MCXEQ As String = "CONST_CUSTOM_MCXEQ"
+
+    Friend Const CONST_HEADING As String = "CONST_HEADING"
+
+    Friend Const CONST_KEY_ENTITY_CODE As String = "CONST_KEY_ENTITY_CODE"
+
+    Friend Const CONST_KEY_SUB_ENTITY_CODE As String = "CONST_KEY_SUB_ENTITY_CODE"
+
+    Friend Const CONST_LOAD_MW_CAPTION As String = "CONST_LOAD_MW_CAPTION"
+
+    Friend Const CONST_MARKETWATCH As String = "CONST_MARKETWATCH"
+
+    Friend Const CONST_MSG_NUM_SCRIP_LIMITATION_BEGINS As String = "CONST_MSG_NUM_SCRIP_LIMITATION_BEGINS"
+
+    Friend Const CONST_PARAMETER_DELIMETER As String = "CONST_PARAMETER_DELIMETER"
+
+    Friend Const CONST_ROW_SEPRATOR As String = "CONST_ROW_SEPRATOR"
+
+    Friend Const CONST_TOKEN_DELIMETER As String = "CONST_TOKEN_DELIMETER"
+
+    Friend Sub CreateSendString(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
+    End Sub
+
+    Friend Const CSTR_NULL_VALUE As String = "CSTR_NULL_VALUE"
+
+    Friend Const DEFAULT_61_ROW_INDICATOR As String = "DEFAULT_61_ROW_INDICATOR"
+
+    Friend DEFAULT_MARKETWATCH_COLUMNS As Object
+
+    Friend Const DEPTH_REQUEST_MSG As String = "DEPTH_REQUEST_MSG"
+
+    Friend DerivedTradeBean As Object
+
+    Friend Sub DisplayMarketStatistics(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing, Optional ByVal p4 As Object = Nothing, Optional ByVal p5 As Object = Nothing, Optional ByVal p6 As Object = Nothing, Optional ByVal p7 As Object = Nothing, Optional ByVal p8 As Object = Nothing, Optional ByVal p9 As Object = Nothing, Optional ByVal p10 As Object = Nothing, Optional ByVal p11 As Object = Nothing, Optional ByVal p12 As Object = Nothing)
+    End Sub
+
+    Friend Shared enuDataType As Object
+
+    Friend NotInheritable Class ExcelReportMessages
+        Public Const ADD_SERIES_EXCEPTION As String = "ADD_SERIES_EXCEPTION"
+        Public Const CONTRACT_NOT_FOUND As String = "CONTRACT_NOT_FOUND"
+        Public Const FILE_DELETE_ERROR As String = "FILE_DELETE_ERROR"
+        Public Const FILE_SAVE_XML As String = "FILE_SAVE_XML"
+        Public Const MULTI_LEG_REPORT As String = "MULTI_LEG_REPORT"
+        Public Const NEXT_MONTH_NOT_FOUND As String = "NEXT_MONTH_NOT_FOUND"
+        Public Const SAVE_COL_PROPERTY As String = "SAVE_COL_PROPERTY"
+        Public Const SAVE_FILE_PROPERTY As String = "SAVE_FILE_PROPERTY"
+        Public Const SAVE_LAYOUT_FILE As String = "SAVE_LAYOUT_FILE"
+        Public Const SAVE_TOKEN As String = "SAVE_TOKEN"
+        Public Const _WARNING_MSG_142 As String = "_WARNING_MSG_142"
+    End Class
+
+    Friend ExceptionMessages As Object
+
+    ''' <summary>The exchange and market tables of the user.</summary>
+    Private ReadOnly Property ExchangeMaster As Utilities.UtilitiesHelper.UtilityEMS
+        Get
+            Return Utilities.UtilitiesHelper.UtilityEMS.GetInstance
+        End Get
+    End Property
+
+    Friend Const EXEC_SP_BACKOFFICE As String = "EXEC_SP_BACKOFFICE"
+
+    Friend Const FBDL_LIMITS_COL_CAPTION As String = "FBDL_LIMITS_COL_CAPTION"
+
+    Friend Const FIELD_SEPARATOR_FOR_MSG61 As String = "FIELD_SEPARATOR_FOR_MSG61"
+
+    Friend Const FIX_DELIMITER As String = "FIX_DELIMITER"
+
+    Friend Const FLOAT_DEFAULT_VALUE As String = "FLOAT_DEFAULT_VALUE"
+
+    Friend FN_BuySell As String = String.Empty
+
+    Friend FN_DISPLAY_EXPIRYDATE As String = String.Empty
+
+    Friend FN_Exchange As String = String.Empty
+
+    Friend FN_EXPIRYDATE As String = String.Empty
+
+    Friend FN_KEY As String = String.Empty
+
+    Friend FN_MarketType As String = String.Empty
+
+    Friend FN_Scrip_Name As String = String.Empty
+
+    Friend FN_ScripCode As String = String.Empty
+
+    Friend FN_SERIES As String = String.Empty
+
+    Friend FN_Series_Name As String = String.Empty
+
+    Friend FN_TradingSymbol As String = String.Empty
+
+    Friend FN_USER_ID As String = String.Empty
+
+    Friend Const FORMS_IN_DIFFERENT_WINDOWS As String = "FORMS_IN_DIFFERENT_WINDOWS"
+
+    Friend Shared frmMDIMain As Object
+
+    Friend Const FULL_MP_VALUE As String = "FULL_MP_VALUE"
+
+    Friend Const GblMarketWatch As String = "GblMarketWatch"
+
+    Friend gblnCallSnapShortOnly As Boolean
+
+    Friend gblnIsAmendOrderFlag As Boolean
+
+    Friend gblnIsCloseMWBtnClickForClosing As Boolean
+
+    Friend gblnIsMDIFormSet As Boolean
+
+    Friend gblnIsNewUserSettingTable As Boolean
+
+    Friend gblnIsNormalMW As Boolean
+
+    Friend gblnIsPriceParamFile As Boolean
+
+    Friend gblnLimitCheck As Boolean
+
+    Friend gblnMCXEnableMarketWatchCloseChangeEvent As Boolean
+
+    Friend gblnOperatesOnLocalDB As Boolean
+
+    Friend gblnSetColumnMessage As Boolean
+
+    Friend gblnSkipDeath As Boolean
+
+    Friend gblnUseSingleSocket As Boolean
+
+    Friend gclsSymbolInfoServer As Object
+
+    Friend gdblLowHigh As Double
+
+    Friend gdblMaxWatchInstruments As Double
+
+    Friend Shared GenerateMarketWatchRow As Object() = New Object(99) {}
+
+    Friend Shared GenerateMarketWatchToken As Object() = New Object(99) {}
+
+    Friend Function GetDataForStocksInstance() As Object
+        Return Nothing
+    End Function
+
+    Friend Function GetFormatPositions(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing) As Object
+        Return Nothing
+    End Function
+
+    Friend Function GetGUI() As Object
+        Return Nothing
+    End Function
+
+    Friend Function GetHeader(Optional ByVal p1 As Object = Nothing) As Object
+        Return Nothing
+    End Function
+
+    Friend Function GetListenerManager() As Object
+        Return Nothing
+    End Function
+
+    Friend getMarketWatchControl As Object
+
+    Friend Function getRowDataForServer(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing) As Object
+        Return Nothing
+    End Function
+
+    Friend Function GetRowMessage(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing) As Object
+        Return Nothing
+    End Function
+
+    Friend Function GetScriptData(Optional ByVal p1 As Object = Nothing) As Object
+        Return Nothing
+    End Function
+
+    Friend Function GetServerData(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing, Optional ByVal p4 As Object = Nothing, Optional ByVal p5 As Object = Nothing, Optional ByVal p6 As Object = Nothing, Optional ByVal p7 As Object = Nothing) As Object
+        Return Nothing
+    End Function
+
+    Friend gfrmContract As Object
+
+    Friend gfrmFormMultiLegMW As Object
+
+    Friend gfrmMDI As Object
+
+    Friend gfrmMDIParent As Object
+
+    Friend gintMarketSegmentId As Integer
+
+    Friend gintMarketWatchRightClickSetting As Integer
+
+    Friend gintMaxScrips As Integer
+
+    Friend WithEvents glbl_strApplicationName As New GUI.cmpLabel
+
+    Friend WithEvents glblDefault_Mw_Ltp As New GUI.cmpLabel
+
+    Friend WithEvents glblDefault_Mw_Ltq As New GUI.cmpLabel
+
+    Friend WithEvents glblDefault_Mw_OPenInterest As New GUI.cmpLabel
+
+    Friend WithEvents glblDefault_Mw_Symbol As New GUI.cmpLabel
+
+    Friend glngFOToken As Long
+
+    Friend GlobalCollections As Object
+
+    Friend NotInheritable Class GlobalTCPModules
+        Public Const DONT_CARE As String = "DONT_CARE"
+        Public Const UserLoginId As String = "UserLoginId"
+    End Class
+
+    Friend Const GlobalTextBracketFW As String = "GlobalTextBracketFW"
+
+    Friend Const GlobalTextTrdReportXLSFileName As String = "GlobalTextTrdReportXLSFileName"
+
+    Friend Const GlobalTextY As String = "GlobalTextY"
+
+    Friend gloginID As Object
+
+    Friend gobjActiveMWForm As Object
+
+    Friend gobjColScriptRef As Object() = New Object(99) {}
+
+    Friend gobjConnParams As Object
+
+    Friend gobjDBI As Object
+
+    Friend gobjExchangeHelper As Object
+
+    Friend Shared gobjExchangeToDisplayExchange As Object
+
+    Friend gobjLogin As Object
+
+    Friend gobjLoginDetails As Object
+
+    Friend gobjPrefs As Object
+
+    Friend gobjScriptsCollection As Object
+
+    Friend gobjScriptSearch As Object
+
+    Friend gobjSocket As Object
+
+    Friend gobjWorkspace As Object
+
+    Friend gobjWSHandler As Object
+
+    Friend gobjWSHandlerBackup As Object
+
+    Friend gScriptSearchControls As Object
+
+    Friend gsqlconn As Object
+
+    Friend gSQLiteconn As Object
+
+    Friend gstrActiveMWName As String = String.Empty
+
+    Friend gstrALERT_CAPTION As String = String.Empty
+
+    Friend gstrBUY As String = String.Empty
+
+    Friend gstrCANCEL As String = String.Empty
+
+    Friend gstrCLOSE As String = String.Empty
+
+    Friend gstrCOMEX As String = String.Empty
+
+    Friend gstrCOMMODITY As String = String.Empty
+
+    Friend gstrCurKey As String = String.Empty
+
+    Friend gstrCURRENCY As String = String.Empty
+
+    Friend gstrDEPTH As String = String.Empty
+
+    Friend gstrDISPLAY As String = String.Empty
+
+    Friend gstrExchangeString As String = String.Empty
+
+    Friend gstrFOExchange As String = String.Empty
+
+    Friend gstrFOExpiry As String = String.Empty
+
+    Friend gstrFOInstrumentName As String = String.Empty
+
+    Friend gstrFOOptionType As String = String.Empty
+
+    Friend gstrFOStrikePrice As String = String.Empty
+
+    Friend gstrFOSymbol As String = String.Empty
+
+    Friend gstrID As String = String.Empty
+
+    Friend gstrMARKET_WATCH_SAVED As String = String.Empty
+
+    Friend gstrMarketWatchDoubleClickExchange As String = String.Empty
+
+    Friend gstrMarketWatchDoubleClickMarket As String = String.Empty
+
+    Friend gstrMarketWatchRightClickExchange As String = String.Empty
+
+    Friend gstrMarketWatchRightClickMarket As String = String.Empty
+
+    Friend gstrMarketWatchSaved As String = String.Empty
+
+    Friend gstrMaxLegs As String = String.Empty
+
+    Friend gstrMESSAGEBOX_CAPTION As String = String.Empty
+
+    Friend gstrMODIFY As String = String.Empty
+
+    Friend gstrMultiLegMW_ColumnName As String = String.Empty
+
+    Friend gstrOI As String = String.Empty
+
+    Friend gstrOPTION_CHAIN As String = String.Empty
+
+    Friend gstrOPTIONS As String = String.Empty
+
+    Friend gstrQUANTITY_STATE As String = String.Empty
+
+    Friend gstrREQ_MAR_WATCH_ID As String = String.Empty
+
+    Friend gstrROW_NUMBER As String = String.Empty
+
+    Friend gstrROW_STATE As String = String.Empty
+
+    Friend gstrSaveMWCaptionText As String = String.Empty
+
+    Friend gstrSELL As String = String.Empty
+
+    Friend gstrSENDERID As String = String.Empty
+
+    Friend gstrSETTINGS As String = String.Empty
+
+    Friend gstrSTATES As String = String.Empty
+
+    Friend gstrSTRATEGY_CLOSE_CONFIRM As String = String.Empty
+
+    Friend Const HIDE_HEADER As String = "HIDE_HEADER"
+
+    Friend Const INT_FIVE As String = "INT_FIVE"
+
+    Friend IS_LOADING_LAYOUT As Object
+
+    Friend ISECSECURITYSTATUS As Object
+
+    Friend Const KEY_SEPARATOR As String = "KEY_SEPARATOR"
+
+    Friend NotInheritable Class Language
+        Public Const MultiLegMW1 As String = "MultiLegMW1"
+        Public Const SearchConstants As String = "SearchConstants"
+    End Class
+
+    Friend WithEvents lblSetColumn As New GUI.cmpLabel
+
+    Friend NotInheritable Class LoadMessage
+        Public Const AllMessages As String = "AllMessages"
+    End Class
+
+    Friend Sub LoadUserSelectedColors()
+    End Sub
+
+    Friend NotInheritable Class LoginValues
+        Public Const MDIParent As String = "MDIParent"
+    End Class
+
+    Friend NotInheritable Class MainApplication
+        Public Const ApplicationName As String = "ApplicationName"
+        Public Const ApplicationTaskManager As String = "ApplicationTaskManager"
+    End Class
+
+    Friend Const MARKET_DEPTH_SELECTION_ERROR_MESSAGE As String = "MARKET_DEPTH_SELECTION_ERROR_MESSAGE"
+
+    Friend Const MARKET_MOVEMENT_VALUE_2 As String = "MARKET_MOVEMENT_VALUE_2"
+
+    Friend Const MARKET_WATCH_ASK As String = "MARKET_WATCH_ASK"
+
+    Friend mblnUseLocalDB As Boolean
+
+    Friend Const MESSAGE_DUPLICATED_SYMBOL_LIMIT_IS_BEGINS_1 As String = "MESSAGE_DUPLICATED_SYMBOL_LIMIT_IS_BEGINS_1"
+
+    Friend Const MESSAGE_DUPLICATED_SYMBOL_LIMIT_IS_BEGINS_2 As String = "MESSAGE_DUPLICATED_SYMBOL_LIMIT_IS_BEGINS_2"
+
+    Friend Const MESSAGE_DUPLICATED_SYMBOL_LIMIT_IS_BEGINS_3 As String = "MESSAGE_DUPLICATED_SYMBOL_LIMIT_IS_BEGINS_3"
+
+    Friend Const MESSAGE_MW_LOADING As String = "MESSAGE_MW_LOADING"
+
+    Friend Const MESSAGE_UPDATING_DATA As String = "MESSAGE_UPDATING_DATA"
+
+    Friend mExchangeReader As Object
+
+    Friend midMultiLegMW As Object
+
+    Friend mintCurrentMarket As Integer
+
+    Friend NotInheritable Class MinusOne
+        Public Const ToString As String = "ToString"
+    End Class
+
+    Friend Const MKT_STOCK_FUTURE_VALUE As String = "MKT_STOCK_FUTURE_VALUE"
+
+    Friend mlngCurrentTokenNo As Long
+
+    Friend mnAddPositionFlag As Integer
+
+    Friend mnuHeader As Object
+
+    Friend mobjContFact As Object
+
+    Friend mobjCurrentlySelected As Object
+
+    Friend Moguls As Object
+
+    Friend moListView As Object
+
+    Friend mPnlShowQuoteDetails As Object
+
+    Friend Const MSG61_HEADER_INDICATOR As String = "MSG61_HEADER_INDICATOR"
+
+    Friend Const MSG_COMPLETE_ORD_RATIO As String = "MSG_COMPLETE_ORD_RATIO"
+
+    Friend Const MSG_DEL_ROW As String = "MSG_DEL_ROW"
+
+    Friend Const MSG_DEL_ROWS As String = "MSG_DEL_ROWS"
+
+    Friend Const MSG_ERROR_CYCLE_TABS As String = "MSG_ERROR_CYCLE_TABS"
+
+    Friend Const MSG_ERROR_IN_LADING_MARKETWATCH As String = "MSG_ERROR_IN_LADING_MARKETWATCH"
+
+    Friend Const MSG_ERROR_LOADING_MARKETWATCH_GENERIC As String = "MSG_ERROR_LOADING_MARKETWATCH_GENERIC"
+
+    Friend Const MSG_ERROR_OCCRRD As String = "MSG_ERROR_OCCRRD"
+
+    Friend Const MSG_ERROR_OCCRRD1 As String = "MSG_ERROR_OCCRRD1"
+
+    Friend Const MSG_HEADER_INFO As String = "MSG_HEADER_INFO"
+
+    Friend Const MSG_MULTI_LEG As String = "MSG_MULTI_LEG"
+
+    Friend Const MSG_NO_OF_ROWS_IN As String = "MSG_NO_OF_ROWS_IN"
+
+    Friend Const MSG_WINDOW_IS_EQUAL_TO As String = "MSG_WINDOW_IS_EQUAL_TO"
+
+    Friend mstrColorFilePath As String = String.Empty
+
+    Friend mstrCurrentExchange As String = String.Empty
+
+    Friend mstrWaitWhileDataLoaded As String = String.Empty
+
+    Friend Sub mTimerElapsedEvent(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Friend Sub mtmrGreekRefreshTimer_Elapsed(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Friend NotInheritable Class MultiLegMW1
+        Public Const CurCol As String = "CurCol"
+    End Class
+
+    Friend Const MW_CAPTION As String = "MW_CAPTION"
+
+    Friend MW_frexMultiLeg As Object
+
+    Friend Const MW_WELCOME_MSG As String = "MW_WELCOME_MSG"
+
+    Friend Const MySettings As String = "MySettings"
+
+    Friend NetPositionBean As Object
+
+    Friend Const NK_MARKETWATCH_ID As String = "NK_MARKETWATCH_ID"
+
+    Friend Const NK_USERID As String = "NK_USERID"
+
+    Friend objSourceMDI As Object
+
+    Friend ofdAddScripts As Object
+
+    Friend Sub OpenAutoOrderExcel()
+    End Sub
+
+    Friend Sub OpenMWInExcelAPI(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Friend Sub PositionToRef(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing, Optional ByVal p4 As Object = Nothing)
+    End Sub
+
+    Friend Const QTTV_FIELD_ARBITRAG_LTQ As String = "QTTV_FIELD_ARBITRAG_LTQ"
+
+    Friend Const QUICK_LIMIT_COL_CAPTION As String = "QUICK_LIMIT_COL_CAPTION"
+
+    Friend Const QUICK_ORDER_COL_CAPTION As String = "QUICK_ORDER_COL_CAPTION"
+
+    Friend Const RECORD_DATA_INDICATOR As String = "RECORD_DATA_INDICATOR"
+
+    Friend Sub RefreshMarketWatch(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Const ROW_SEPARATOR_FOR_MSG61 As String = "ROW_SEPARATOR_FOR_MSG61"
+
+    ''' <summary>The scrips of the masters.</summary>
+    Private ReadOnly Property ScripMaster As Utilities.UtilitiesHelper.UtilityScript
+        Get
+            Return Utilities.UtilitiesHelper.UtilityScript.GetInstance
+        End Get
+    End Property
+
+    Friend Sub ScriptSearch(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
+    End Sub
+
+    Friend Const SDIFORMS As String = "SDIFORMS"
+
+    Friend Const SEARCH_CONTRACTS_BSECURRENCY_CONTROL As String = "SEARCH_CONTRACTS_BSECURRENCY_CONTROL"
+
+    Friend Const SEARCH_CONTRACTS_CONTROL As String = "SEARCH_CONTRACTS_CONTROL"
+
+    Friend Const SEARCH_CONTRACTS_NSECURRENCY_CONTROL As String = "SEARCH_CONTRACTS_NSECURRENCY_CONTROL"
+
+    Friend Const SEARCH_CONTRACTS_ZALVITRO_CONTROL As String = "SEARCH_CONTRACTS_ZALVITRO_CONTROL"
+
+    Friend Const SEARCH_NSECURR_SPDCONTRACTS_CONTROL As String = "SEARCH_NSECURR_SPDCONTRACTS_CONTROL"
+
+    Friend Const SEARCH_NSEDER_SPDCONTRACTS_CONTROL As String = "SEARCH_NSEDER_SPDCONTRACTS_CONTROL"
+
+    Friend Const SEARCH_REPO_CONTRACTS_ZALVITRO_CONTROL As String = "SEARCH_REPO_CONTRACTS_ZALVITRO_CONTROL"
+
+    Friend Const SEARCH_SECURITY_CONTROL As String = "SEARCH_SECURITY_CONTROL"
+
+    Friend Const SEC_NAME As String = "SEC_NAME"
+
+    Friend NotInheritable Class SegmentFields
+        Public Const CommonField As String = "CommonField"
+    End Class
+
+    Friend Const SELL_QUICK_LIMIT_COL_CAPTION As String = "SELL_QUICK_LIMIT_COL_CAPTION"
+
+    Friend Const SELL_QUICK_ORDER_COL_CAPTION As String = "SELL_QUICK_ORDER_COL_CAPTION"
+
+    Friend Sub SendBroadCast(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Function SendHTTPRequestCommand(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing, Optional ByVal p4 As Object = Nothing, Optional ByVal p5 As Object = Nothing, Optional ByVal p6 As Object = Nothing, Optional ByVal p7 As Object = Nothing) As Object
+        Return Nothing
+    End Function
+
+    Friend Function SendMessage61(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing) As Object
+        Return Nothing
+    End Function
+
+    Friend Sub SendRequest(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend NotInheritable Class ServerConstants
+        Public Const CONE As String = "CONE"
+        Public Const CZERO As String = "0"
+    End Class
+
+    Friend Const SET_COLUMNS_MSG_NAME As String = "SET_COLUMNS_MSG_NAME"
+
+    Friend Const SetMessage As String = "SetMessage"
+
+    Friend SFE As Object
+
+    Friend Const SGT_EGR_VALUE As String = "SGT_EGR_VALUE"
+
+    Friend Const SHORT_APPLICATION_NAME As String = "SHORT_APPLICATION_NAME"
+
+    Friend Const SHOW_HEADER_TEXT As String = "SHOW_HEADER_TEXT"
+
+    Friend Sub ShowHide(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing, Optional ByVal p4 As Object = Nothing, Optional ByVal p5 As Object = Nothing, Optional ByVal p6 As Object = Nothing, Optional ByVal p7 As Object = Nothing)
+    End Sub
+
+    Friend Sub ShowQuoteDetails(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
+    End Sub
+
+    Friend Sub ShowScripDetails(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Sub ShowScriptOnStrip(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
+    End Sub
+
+    Friend Const STR_BLANK As String = ""
+
+    Friend Const STR_CONSTANT_ADD_MARKET_WATCH_SCRIPT As String = "STR_CONSTANT_ADD_MARKET_WATCH_SCRIPT"
+
+    Friend Const STR_CONSTANT_ALREADY_ADDED_FROM As String = "STR_CONSTANT_ALREADY_ADDED_FROM"
+
+    Friend Const STR_CONSTANT_CE As String = "STR_CONSTANT_CE"
+
+    Friend Const STR_CONSTANT_EMPTY As String = ""
+
+    Friend Const STR_CONSTANT_EXCHANGE As String = "STR_CONSTANT_EXCHANGE"
+
+    Friend Const STR_CONSTANT_EXCHANGE_MSG As String = "STR_CONSTANT_EXCHANGE_MSG"
+
+    Friend Const STR_CONSTANT_LSTRDATA As String = "STR_CONSTANT_LSTRDATA"
+
+    Friend Const STR_CONSTANT_MARKET_WATCH As String = "STR_CONSTANT_MARKET_WATCH"
+
+    Friend Const STR_CONSTANT_STRDATA As String = "STR_CONSTANT_STRDATA"
+
+    Friend Const STR_CONSTANT_THE_SCRIPT As String = "STR_CONSTANT_THE_SCRIPT"
+
+    Friend Const STR_CONSTANT_THE_SCRIPT_MSG As String = "STR_CONSTANT_THE_SCRIPT_MSG"
+
+    Friend Const STR_CONSTANT_UNDERSCORE As String = "_"
+
+    Friend Const STR_CONSTANT_ZERO As String = "0"
+
+    Friend Const SUCCESS_MESSAGE_TITLE As String = "SUCCESS_MESSAGE_TITLE"
+
+    Friend tlsHeaderAVG As Object
+
+    Friend tlsHeaderBUY As Object
+
+    Friend tlsHeaderCANCEL As Object
+
+    Friend tlsHeaderClose As Object
+
+    Friend tlsHeaderCustom As Object
+
+    Friend tlsHeaderDEPTH As Object
+
+    Friend tlsHeaderLTQ As Object
+
+    Friend tlsHeaderModify As Object
+
+    Friend tlsHeaderOI As Object
+
+    Friend tlsHeaderSELL As Object
+
+    Friend tlsHeaderSETTINGS As Object
+
+    Friend NotInheritable Class TokenDetails
+        Public Const BUY As String = "BUY"
+        Public Const BUYSELL As String = "BUYSELL"
+        Public Const EXCHANGE As String = "EXCHANGE"
+        Public Const EXPIRYDATE As String = "EXPIRYDATE"
+        Public Const INSTRUMENT As String = "INSTRUMENT"
+        Public Const MULTIPLIER As String = "MULTIPLIER"
+        Public Const OPTIONTYPE As String = "OPTIONTYPE"
+        Public Const SCRIP As String = "SCRIP"
+        Public Const SCRIPSEGMENT As String = "SCRIPSEGMENT"
+        Public Const SEGMENT As String = "SEGMENT"
+        Public Const SERIES As String = "SERIES"
+        Public Const STRIKE As String = "STRIKE"
+        Public Const TOKEN As String = "TOKEN"
+    End Class
+
+    Friend tsHeaderDisplay As Object
+
+    Friend UDT As Object
+
+    Friend Const UNDERLYING_NAME As String = "UNDERLYING_NAME"
+
+    Friend Const WINDOW_REF As String = "WINDOW_REF"
+
+    Friend XMLTags As Object
+
+    Friend Function 퀌() As Object
+        Return Nothing
+    End Function
+
+    Friend Function 퀐() As Object
+        Return Nothing
+    End Function
+
+    Friend Function 퀭() As Object
+        Return Nothing
+    End Function
+
+    Friend Function 퀰() As Object
+        Return Nothing
+    End Function
+
+    Friend Function 퀷() As Object
+        Return Nothing
+    End Function
+
+    Friend Function 퀹() As Object
+        Return Nothing
+    End Function
+
+    Friend Function 큊() As Object
+        Return Nothing
+    End Function
+
+    Friend Function 큡() As Object
+        Return Nothing
+    End Function
+
+    Friend Function 큪() As Object
+        Return Nothing
+    End Function
+
+End Class

@@ -1,0 +1,841 @@
+''' <summary>
+''' Members that the files of frmMultiLegMW use and no file declares.
+''' </summary>
+Partial Class frmMultiLegMW
+
+    Friend _moAlertHelper As Object
+
+    Friend _moUserConfiguration As Object
+
+    Friend _sendForm As Object
+
+    Friend Const ADD_TO_WATCH_STRING As String = "ADD_TO_WATCH_STRING"
+
+    Friend AddRowToGrid As Object() = New Object(99) {}
+
+    Friend AddScrip As Object
+
+    Friend Const APPLICATION_FORMULA_COL As String = "APPLICATION_FORMULA_COL"
+
+    Friend NotInheritable Class ApplicationConstants
+        Public Const COLUMN_VOLUME As String = "COLUMN_VOLUME"
+        Public Const C_ARROW As String = "C_ARROW"
+        Public Const C_COLUMN_BUY_SELL As String = "C_COLUMN_BUY_SELL"
+        Public Const C_COLUMN_LTP As String = "C_COLUMN_LTP"
+        Public Const C_COLUMN_OPEN_INTEREST As String = "C_COLUMN_OPEN_INTEREST"
+        Public Const C_COLUMN_QTY As String = "C_COLUMN_QTY"
+        Public Const C_EMPTY As String = ""
+        Public Const C_ERROR_KEY_INITIALISEEVALUATE_ERROR As String = "C_ERROR_KEY_INITIALISEEVALUATE_ERROR"
+        Public Const C_ERROR_KEY_LOADMARKETWATCH_ERROR As String = "C_ERROR_KEY_LOADMARKETWATCH_ERROR"
+        Public Const C_ERROR_KEY_LOAD_LOAD_INSTRUMENT As String = "C_ERROR_KEY_LOAD_LOAD_INSTRUMENT"
+        Public Const C_ERROR_KEY_LOAD_MULTILEG_MW As String = "C_ERROR_KEY_LOAD_MULTILEG_MW"
+        Public Const C_ERROR_KEY_MULTILEG_COLHEADERSET As String = "C_ERROR_KEY_MULTILEG_COLHEADERSET"
+        Public Const C_ERROR_KEY_SETFORMULA_ERROR As String = "C_ERROR_KEY_SETFORMULA_ERROR"
+        Public Const C_EXTRA_PARAM_NAME As String = "C_EXTRA_PARAM_NAME"
+        Public Const C_EXTRA_PARAM_VALUE As String = "C_EXTRA_PARAM_VALUE"
+        Public Const C_HEADER_HEIGHT As String = "C_HEADER_HEIGHT"
+        Public Const C_PARAM_MARKET_WATCH_ID As String = "C_PARAM_MARKET_WATCH_ID"
+        Public Const C_PARAM_USER_ID As String = "C_PARAM_USER_ID"
+    End Class
+
+    Friend NotInheritable Class ApplicationUtils
+        Public Const KeyMapping As String = "KeyMapping"
+    End Class
+
+    Friend Sub AssignAuditDetails(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Const BackUp_FIELD_ID As String = "BackUp_FIELD_ID"
+
+    Friend Const Backup_Legid As String = "Backup_Legid"
+
+    Friend BaseForm As Object
+
+    Friend Const BEST_BID_STRING As String = "BEST_BID_STRING"
+
+    Friend Const BEST_OFFER_STRING As String = "BEST_OFFER_STRING"
+
+    Friend bindLinkedBcAssinments As Object
+
+    Friend blnMultiLegSearchPreviousKeyPressed As Boolean
+
+    Friend blnSendSetColumns As Boolean
+
+    Friend blnSetColumns As Boolean
+
+    Friend blnValueFromCashFund As Boolean
+
+    Friend Const BOLT_APPLICATION As String = "BOLT_APPLICATION"
+
+    Friend BroadcastListener As Object
+
+    Friend BroadcastMessage As Object() = New Object(99) {}
+
+    Friend Const BUY_CALL As String = "BUY_CALL"
+
+    Friend Const BUY_PUT As String = "BUY_PUT"
+
+    Friend CallC As Object() = New Object(99) {}
+
+    Friend Sub CallMultiLegScreenMW(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing, Optional ByVal p4 As Object = Nothing, Optional ByVal p5 As Object = Nothing, Optional ByVal p6 As Object = Nothing, Optional ByVal p7 As Object = Nothing, Optional ByVal p8 As Object = Nothing)
+    End Sub
+
+    Friend Const cFS As String = "cFS"
+
+    Friend cmpSplash As Object
+
+    Friend Const ColSeparator As String = "ColSeparator"
+
+    Friend Const COLUMN_ROWSTATE As String = "COLUMN_ROWSTATE"
+
+    Friend Const COLUMN_SEPARATOR_EQUAL As String = "COLUMN_SEPARATOR_EQUAL"
+
+    Friend Const COMMA_SEPARATOR As String = ","
+
+    Friend NotInheritable Class Contants
+        Public Const [ALIAS] As String = "ALIAS"
+        Public Const UPDATE_CELL As String = "UPDATE_CELL"
+    End Class
+
+    Friend Const CONTRACT_TEXT As String = "CONTRACT_TEXT"
+
+    Friend ConvKeyEventArgs As Object() = New Object(99) {}
+
+    Friend createFormatedRecord As Object() = New Object(99) {}
+
+    Friend createFormatedRecordWithLinked As Object() = New Object(99) {}
+
+    Friend Sub createGVSearchTable(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Sub createMarketWatchTable(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Sub CreateMultiLegMainMW()
+    End Sub
+
+    Friend CURRENT_DERIVATIVE_EXCHANGE As Object
+
+    Friend Const CURRENT_DERIVATIVE_SYMBOL As String = "CURRENT_DERIVATIVE_SYMBOL"
+
+    Friend CURRENT_DERIVATIVE_TOKEN As Object
+
+    Friend CURRENT_EXCHANGE As Object
+
+    Friend Const CURRENT_INSTRUMENT_NAME As String = "CURRENT_INSTRUMENT_NAME"
+
+    Friend CURRENT_MODE As Object
+
+    Friend Const CURRENT_SERIES As String = "CURRENT_SERIES"
+
+    Friend Const CURRENT_SYMBOL As String = "CURRENT_SYMBOL"
+
+    Friend CURRENT_TOKEN As Object
+
+    Friend Sub dataGrid_LayoutUpdated(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Friend Sub dataGridDeleteAction()
+    End Sub
+
+    Friend Const DataGridLTP As String = "DataGridLTP"
+
+    Friend Const DataGridMarketDepth As String = "DataGridMarketDepth"
+
+    Friend Const DataGridQty As String = "DataGridQty"
+
+    Friend Sub dataGridViewin_CellMouseDoubleClick(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Friend Sub dataGridViewin_ColumnMoved(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Friend Sub dataGridViewin_ColumnWidthChanged(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Friend Sub dataGridViewin_KeyDown(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Friend Sub dataGridViewin_LayoutUpdated(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Friend Sub DeleteMethod()
+    End Sub
+
+    Friend dgRestoreWindow As Object
+
+    Friend Const DIRECTION As String = "DIRECTION"
+
+    Friend Const DISPLAY_INDEX As String = "DISPLAY_INDEX"
+
+    Friend Sub EnableDisableCommandButtons(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Const EQUITY_TEXT As String = "EQUITY_TEXT"
+
+    Friend Const ERR_MESSAGE_001 As String = "ERR_MESSAGE_001"
+
+    Friend Const ERR_MESSAGE_002 As String = "ERR_MESSAGE_002"
+
+    Friend Const ERROR_WHILE_HANDLING_KEY_BOARD_SHORTCUTS As String = "ERROR_WHILE_HANDLING_KEY_BOARD_SHORTCUTS"
+
+    Friend Const ERROR_WHILE_UPDATING_UI As String = "ERROR_WHILE_UPDATING_UI"
+
+    Friend Const ERRORMSG_MW_LAYOUT_CREATION_FAILED As String = "ERRORMSG_MW_LAYOUT_CREATION_FAILED"
+
+    Friend Const ERRORMSG_WHILE_CREATING_MW_LAYOUT As String = "ERRORMSG_WHILE_CREATING_MW_LAYOUT"
+
+    Friend Const EXCHANGE_VALUE As String = "EXCHANGE_VALUE"
+
+    Friend Const FAILURE_FLAG As String = "FAILURE_FLAG"
+
+    Friend Const FEQ_CONTRACT_TEXT As String = "FEQ_CONTRACT_TEXT"
+
+    Friend Const FEQ_IDX_CUR As String = "FEQ_IDX_CUR"
+
+    Friend Const FIELD_NAME As String = "FIELD_NAME"
+
+    Friend Sub FillRowCount(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Sub fnActiveHandle(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Sub fnSaveAsMultilegMW(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
+    End Sub
+
+    Friend Sub fnSaveMutiLeg(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Sub fnScriptSearch(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing, Optional ByVal p4 As Object = Nothing)
+    End Sub
+
+    Friend Const FORMNAME_CONTRACT_BSEEGR As String = "FORMNAME_CONTRACT_BSEEGR"
+
+    Friend Const FORMNAME_CONTRACT_DGCX As String = "FORMNAME_CONTRACT_DGCX"
+
+    Friend Const FORMNAME_CONTRACT_MCX As String = "FORMNAME_CONTRACT_MCX"
+
+    Friend Const FORMNAME_CONTRACT_MCXCurrency As String = "FORMNAME_CONTRACT_MCXCurrency"
+
+    Friend Const FORMNAME_CONTRACT_NSECOMM As String = "FORMNAME_CONTRACT_NSECOMM"
+
+    Friend Const FORMNAME_MARKETWATCH As String = "FORMNAME_MARKETWATCH"
+
+    Friend Const FormulaText As String = "FormulaText"
+
+    Friend frmMain As Object
+
+    Friend frmMarketWatchInstance As Object
+
+    Friend Shared frmMultiLeg As Object
+
+    Friend frmMultiLegMWInstance As Object
+
+    Friend frmSecurityInstance As Object
+
+    Friend frmSnapQuote As Object
+
+    Friend g_blnDayOrderValidity As Boolean
+
+    Friend g_blnInvalidPrice As Boolean
+
+    Friend g_blnIsDematEnabled As Boolean
+
+    Friend g_blnPriceCapping As Boolean
+
+    Friend g_blnSquareOffFeature As Boolean
+
+    Friend gAddColumnB As Object
+
+    Friend gAddColumnG As Object
+
+    Friend gAddColumnR As Object
+
+    Friend gAddFontColor2B As Object
+
+    Friend gAddFontColor2G As Object
+
+    Friend gAddFontColor2R As Object
+
+    Friend gblnDBConnected As Boolean
+
+    Friend gblnEditMW As Boolean
+
+    Friend gblnEnableRefreshTouchlineAfterMarketWatch As Boolean
+
+    Friend gblnIsThickClient As Boolean
+
+    Friend gblnIsWorkspaceWindow As Boolean
+
+    Friend gblnLimitApplicationOblicationsToMainWindow As Boolean
+
+    Friend gblnSendExtraParameter As Boolean
+
+    Friend gblnUseHttpBroadcast As Boolean
+
+    Friend gCollScripsInMemory As Object
+
+    Friend gdblAssetToken As Double
+
+    Friend gdialShowMarketWatch As Object
+
+    Friend GENERIC_COLUMN As Object
+
+    Friend Function GetDataForStocksInstance() As Object
+        Return Nothing
+    End Function
+
+    Friend Const GetID As String = "GetID"
+
+    Friend Function GetMarketWatchKey() As Object
+        Return Nothing
+    End Function
+
+    Friend Shared Function GetMarketWatchTokensInfoString(Optional ByVal p1 As Object = Nothing) As Object
+        Return Nothing
+    End Function
+
+    Friend gFOHashTable As Object
+
+    Friend gHashTable As Hashtable = New Hashtable
+
+    Friend gHeaderColorB As Object
+
+    Friend gHeaderColorG As Object
+
+    Friend gHeaderColorR As Object
+
+    Friend gintColumnTextColorB As Integer
+
+    Friend gintColumnTextColorG As Integer
+
+    Friend gintColumnTextColorR As Integer
+
+    Friend gintHeaderColorB As Integer
+
+    Friend gintHeaderColorG As Integer
+
+    Friend gintHeaderColorR As Integer
+
+    Friend gintInstrumentType As Integer
+
+    Friend gintMaxLimitOfScrips As Integer
+
+    Friend gintSelectedMarket As Integer
+
+    Friend gintTouchLineSecurityToken As Integer
+
+    Friend gintTouchLineToken As Integer
+
+    Friend Const [Global] As String = "Global"
+
+    Friend Const GLOBAL_MAX_SCRIPS As String = "GLOBAL_MAX_SCRIPS"
+
+    Friend gLoginConfiguration As Object
+
+    Friend gMyUserSetting As Object
+
+    Friend gobjAddScripMW As Object
+
+    Friend gobjCurrentMarketWatch As Object
+
+    Friend gobjExchangeInfo As Object
+
+    Friend gObjMaximumToken As Object
+
+    Friend gobjScripInfo As Object
+
+    Friend gObjSearchDelay As Object
+
+    Friend gobjUser As Object
+
+    Friend gobjWinClientCSUserParameters As Object
+
+    Friend gObjWinClientData As Object
+
+    Friend gObjWinClientMemoryCache As Object
+
+    Friend gobjWinClientUserData As Object
+
+    Friend gstrAssetToken As String = String.Empty
+
+    Friend gstrBuySellSearchColumn As String = String.Empty
+
+    Friend gstrDefaultSelectedSearchColumn As String = String.Empty
+
+    Friend gstrExpiryDate As String = String.Empty
+
+    Friend gstrInstrumentName As String = String.Empty
+
+    Friend gstrLocalDBPath As String = String.Empty
+
+    Friend gstrLtpSearchColumn As String = String.Empty
+
+    Friend gstrOISearchColumn As String = String.Empty
+
+    Friend gstrOptionType As String = String.Empty
+
+    Friend gstrQtySearchColumn As String = String.Empty
+
+    Friend gstrSelectedSeries As String = String.Empty
+
+    Friend gstrSelectiveFandOExch As String = String.Empty
+
+    Friend gstrSelectiveStockExch As String = String.Empty
+
+    Friend gstrSelectiveStockKey As String = String.Empty
+
+    Friend gstrSelectiveSymbol As String = String.Empty
+
+    Friend gstrStrikePrice As String = String.Empty
+
+    Friend gstrSymbol As String = String.Empty
+
+    Friend gstrTouchLineContractExchange As String = String.Empty
+
+    Friend gstrTouchLineContractSymbol As String = String.Empty
+
+    Friend gstrTouchLineExchange As String = String.Empty
+
+    Friend gstrTouchLineExpiryDate As String = String.Empty
+
+    Friend gstrTouchLineInstrumentName As String = String.Empty
+
+    Friend gstrTouchLineOptionType As String = String.Empty
+
+    Friend gstrTouchLineSelectedKey As String = String.Empty
+
+    Friend gstrTouchLineSeries As String = String.Empty
+
+    Friend gstrTouchLineStrikePrice As String = String.Empty
+
+    Friend gstrTouchLineSymbol As String = String.Empty
+
+    Friend Const HEADER_COLUMN_SEPARATOR As String = "HEADER_COLUMN_SEPARATOR"
+
+    Friend Const HEADER_RECORD_SEPARATOR As String = "HEADER_RECORD_SEPARATOR"
+
+    Friend Const HEADER_ROW_SEPARATOR As String = "HEADER_ROW_SEPARATOR"
+
+    Friend Const HEADER_TOTAL_RECORDS As String = "HEADER_TOTAL_RECORDS"
+
+    Friend hstMainMDI As Object() = New Object(99) {}
+
+    Friend NotInheritable Class IndicesTYpe
+        Public Const BSEEGR As String = "BSEEGR"
+    End Class
+
+    Friend Sub initMarketWatch()
+    End Sub
+
+    Friend int_SelectedExchangeId As Integer
+
+    Friend int_SelectedScripMarketId As Integer
+
+    Friend IsArbitrageMarketWatch As Boolean
+
+    Friend LastTime As Object
+
+    Friend Sub LaunchWebCharts(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Const LIMIT1 As String = "LIMIT1"
+
+    Friend Shared listFrmMultiLeg As Object() = New Object(99) {}
+
+    Friend Sub LoadBackOfficeSymbol(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
+    End Sub
+
+    Friend Const LOC_IN_EXCHANGE As String = "LOC_IN_EXCHANGE"
+
+    Friend Const LOC_LIST_OF_EXCHANGE As String = "LOC_LIST_OF_EXCHANGE"
+
+    Friend Const LOC_LOAD_FILE As String = "LOC_LOAD_FILE"
+
+    Friend Const LOC_MULTI_LEG_MW As String = "LOC_MULTI_LEG_MW"
+
+    Friend Const LOC_SCRIP_EXISTS As String = "LOC_SCRIP_EXISTS"
+
+    Friend Const LocalDbCollection As String = "LocalDbCollection"
+
+    Friend NotInheritable Class Login
+        Public Const UserId As String = "UserId"
+    End Class
+
+    Friend NotInheritable Class LogMessages
+        Public Const FN_STATIC As String = "FN_STATIC"
+    End Class
+
+    Friend long_SelectedScripToken As Long
+
+    Friend mainApp As Object
+
+    Friend MarketWatchVM As Object
+
+    Friend NotInheritable Class MasterConstants
+        Public Const MKT_DER_FUT_TOK_INST_TYPE As String = "MKT_DER_FUT_TOK_INST_TYPE"
+        Public Const MKT_DER_OPT_TOK_INST_TYPE As String = "MKT_DER_OPT_TOK_INST_TYPE"
+    End Class
+
+    Friend mblnStatus As Boolean
+
+    Friend Const MDI_BULK_OrdER As String = "MDI_BULK_OrdER"
+
+    Friend mdiBOWeb As Object
+
+    Friend mdichildActive As Object
+
+    Friend mdictSymbolSearch As Object() = New Object(99) {}
+
+    Friend mdishares As New Hashtable
+
+    Friend Const MESSAGE_MARKETWATCHSAVED As String = "MESSAGE_MARKETWATCHSAVED"
+
+    Friend Const MessageHeader As String = "MessageHeader"
+
+    Friend Messages As Object
+
+    Friend mFOMultiMktWatches As Object() = New Object(99) {}
+
+    Friend mfrmActiveMultiLegMW As Object
+
+    Friend mintMultilegsMWCount As Integer
+
+    ''' <summary>The exchange and market tables of the user.</summary>
+    Private ReadOnly Property MktEnum As Utilities.UtilitiesHelper.UtilityEMS
+        Get
+            Return Utilities.UtilitiesHelper.UtilityEMS.GetInstance
+        End Get
+    End Property
+
+    Friend mlngContractToken As Long
+
+    Friend mlngToken As Long
+
+    Friend mMarket_Movements_Main_Form As Object
+
+    Friend Const MNU_CHARTMENU_TEXT As String = "MNU_CHARTMENU_TEXT"
+
+    Friend Const MNU_ROWSCOUNT As String = "MNU_ROWSCOUNT"
+
+    Friend Function mnuChartMenu() As Object
+        Return Nothing
+    End Function
+
+    Friend Function mnuItemAddToWatch() As Object
+        Return Nothing
+    End Function
+
+    Friend Function mnuItemBestBid() As Object
+        Return Nothing
+    End Function
+
+    Friend Function mnuItemBestOffer() As Object
+        Return Nothing
+    End Function
+
+    Friend Function mnuItemBuy() As Object
+        Return Nothing
+    End Function
+
+    Friend Function mnuItemBuyCall() As Object
+        Return Nothing
+    End Function
+
+    Friend Function mnuItemBuyCallOrder() As Object
+        Return Nothing
+    End Function
+
+    Friend Function mnuItemBuyOrder() As Object
+        Return Nothing
+    End Function
+
+    Friend Function mnuItemBuyPut() As Object
+        Return Nothing
+    End Function
+
+    Friend Function mnuItemBuyPutOrder() As Object
+        Return Nothing
+    End Function
+
+    Friend Function mnuItemExportBulkOrder() As Object
+        Return Nothing
+    End Function
+
+    Friend Function mnuItemSell() As Object
+        Return Nothing
+    End Function
+
+    Friend Function mnuItemSellCall() As Object
+        Return Nothing
+    End Function
+
+    Friend Function mnuItemSellCallOrder() As Object
+        Return Nothing
+    End Function
+
+    Friend Function mnuItemSellOrder() As Object
+        Return Nothing
+    End Function
+
+    Friend Function mnuItemSellPut() As Object
+        Return Nothing
+    End Function
+
+    Friend Function mnuItemSellPutOrder() As Object
+        Return Nothing
+    End Function
+
+    Friend Function mnurowscount() As Object
+        Return Nothing
+    End Function
+
+    Friend Function mnuSymbolInfo() As Object
+        Return Nothing
+    End Function
+
+    Friend mobjUcConfigDetails As Object
+
+    Friend Const MSG_HEADER As String = "MSG_HEADER"
+
+    Friend NotInheritable Class MsgLoc
+        Public Const ERROR0021 As String = "ERROR0021"
+        Public Const MESSAGE0019 As String = "MESSAGE0019"
+        Public Const MESSAGE0022 As String = "MESSAGE0022"
+    End Class
+
+    Friend mstrContractExchange As String = String.Empty
+
+    Friend mstrContractInstrumentType As String = String.Empty
+
+    Friend mstrDisplayKey As String = String.Empty
+
+    Friend mstrExpiry As String = String.Empty
+
+    Friend mstrExpiryDateSpot As String = String.Empty
+
+    Friend mstrInstrumentname As String = String.Empty
+
+    Friend mstrStrike As String = String.Empty
+
+    Friend Const Multi_Leg_Field_Four As String = "Multi_Leg_Field_Four"
+
+    Friend Const Multi_Leg_Field_One As String = "Multi_Leg_Field_One"
+
+    Friend Const Multi_Leg_Field_Three As String = "Multi_Leg_Field_Three"
+
+    Friend Const Multi_Leg_Field_Two As String = "Multi_Leg_Field_Two"
+
+    Friend Const Multi_Leg_Number_of_Legs As String = "Multi_Leg_Number_of_Legs"
+
+    Friend Const MULTI_MW_REQUEST_CODE As String = "MULTI_MW_REQUEST_CODE"
+
+    Friend Const MultiLeg_MultiLegMarketWatchID As String = "MultiLeg_MultiLegMarketWatchID"
+
+    Friend Const MultiLegMarketWatch_ADMIN As String = "MultiLegMarketWatch_ADMIN"
+
+    Friend Const MultiLegMarketWatch_FORMAT As String = "MultiLegMarketWatch_FORMAT"
+
+    Friend Const MultiLegMarketWatch_ISTEMP As String = "MultiLegMarketWatch_ISTEMP"
+
+    Friend Const MultiLegMarketWatch_ISTEMP_COLUMNS As String = "MultiLegMarketWatch_ISTEMP_COLUMNS"
+
+    Friend Const MultiLegMarketWatch_name As String = "MultiLegMarketWatch_name"
+
+    Friend Const MultiLegMarketWatch_SEGMENT_ID As String = "MultiLegMarketWatch_SEGMENT_ID"
+
+    Friend Const MultiLegMarketWatch_TYPE As String = "MultiLegMarketWatch_TYPE"
+
+    Friend Const MultiLegMarketWatch_USID As String = "MultiLegMarketWatch_USID"
+
+    Friend Const MW_ID As String = "MW_ID"
+
+    Friend mWSSRow As Object
+
+    Friend MyMDIForm As Object
+
+    Friend NotInheritable Class MyMessageButtons
+        Public Const OK As String = "OK"
+    End Class
+
+    Friend Const NEW_MW_NAME As String = "NEW_MW_NAME"
+
+    Friend Sub objCollectionAfterDeleteRow(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Friend ObjectSecurityMaster As Object
+
+    Friend objFrmBulkOrders As Object
+
+    Friend objFrmMultiLegMW As Object
+
+    Friend objfrmOptionAid As Object
+
+    Friend objMarketWatchId As Object
+
+    Friend objMDIParent As Object
+
+    Friend objMyZalvitroForm As Object
+
+    Friend objUserConfiguration As Object
+
+    Friend Sub OpenAutoOrderExcel()
+    End Sub
+
+    Friend Sub OpenDefaultBrowser(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
+    End Sub
+
+    Friend OpenFileDialogImport As Object
+
+    Friend Sub OpenMWInExcelAPI(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Sub OpenScripQuote(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Const Option_SLB As String = "Option_SLB"
+
+    Friend WithEvents pnlControl As New GUI.cmpPanel
+
+    Friend Const RECORD_SEPARATOR_MT002 As String = "RECORD_SEPARATOR_MT002"
+
+    Friend Sub RefreshData_Elapsed(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Friend Const RefreshMarketWatch As String = "RefreshMarketWatch"
+
+    Friend Const REQUEST_NAME_MT002 As String = "REQUEST_NAME_MT002"
+
+    Friend Const REQUEST_NUMBER As String = "REQUEST_NUMBER"
+
+    Friend Const REQUEST_NUMBER_ZERO As String = "0"
+
+    Friend Const REQUEST_TOKEN As String = "REQUEST_TOKEN"
+
+    Friend Const REQUEST_TOKEN_PROPERTY As String = "REQUEST_TOKEN_PROPERTY"
+
+    Friend RequestStoreInBackOffice As Object() = New Object(99) {}
+
+    Friend Const RESPONSE_DELIMITER As String = "RESPONSE_DELIMITER"
+
+    Friend Const ROW_ID As String = "ROW_ID"
+
+    Friend Const ROW_SEPARATOR_TILDA As String = "ROW_SEPARATOR_TILDA"
+
+    Friend Const ROWSTATE As String = "ROWSTATE"
+
+    Friend Const RS As String = "RS"
+
+    Friend Sub SaveMarketWatch(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
+    End Sub
+
+    ''' <summary>The scrips of the masters.</summary>
+    Private ReadOnly Property ScripMaster As Utilities.UtilitiesHelper.UtilityScript
+        Get
+            Return Utilities.UtilitiesHelper.UtilityScript.GetInstance
+        End Get
+    End Property
+
+    Friend Sub ScrollToTop_Elapsed(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Friend Const SELL_CALL As String = "SELL_CALL"
+
+    Friend Const SELL_STRING As String = "SELL_STRING"
+
+    Friend Sub sendBroadcastMessage(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Sub SendBroadcastOverSocket(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Const SendCloseBroadcastMsg As String = "SendCloseBroadcastMsg"
+
+    Friend Function SendData(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing, Optional ByVal p4 As Object = Nothing, Optional ByVal p5 As Object = Nothing, Optional ByVal p6 As Object = Nothing, Optional ByVal p7 As Object = Nothing) As Object
+        Return Nothing
+    End Function
+
+    Friend Const SendInfoOnRowAdd As String = "SendInfoOnRowAdd"
+
+    Friend Function SendRequestToMWT002(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing, Optional ByVal p4 As Object = Nothing, Optional ByVal p5 As Object = Nothing, Optional ByVal p6 As Object = Nothing, Optional ByVal p7 As Object = Nothing) As Object
+        Return Nothing
+    End Function
+
+    Friend Const SEQUENCE As String = "SEQUENCE"
+
+    Friend Sub SetMinSize(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
+    End Sub
+
+    Friend NotInheritable Class SharedFunctions
+        Public Const ID_DELIMITER As String = "ID_DELIMITER"
+    End Class
+
+    Friend Sub ShowAddScripMultiplePage(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing, Optional ByVal p4 As Object = Nothing, Optional ByVal p5 As Object = Nothing, Optional ByVal p6 As Object = Nothing, Optional ByVal p7 As Object = Nothing, Optional ByVal p8 As Object = Nothing)
+    End Sub
+
+    Friend Sub ShowMessageBox(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing, Optional ByVal p4 As Object = Nothing, Optional ByVal p5 As Object = Nothing)
+    End Sub
+
+    Friend Sub ShowMultiLegMarketWatch(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing, Optional ByVal p4 As Object = Nothing, Optional ByVal p5 As Object = Nothing, Optional ByVal p6 As Object = Nothing, Optional ByVal p7 As Object = Nothing, Optional ByVal p8 As Object = Nothing)
+    End Sub
+
+    Friend Sub ShowMWAfterLoadStatus()
+    End Sub
+
+    Friend Sub ShowScripDetails(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
+    End Sub
+
+    Friend Const SOCKET_EOL As String = "SOCKET_EOL"
+
+    Friend Const SOCKET_MINI_COLON_DELIMETER As String = "SOCKET_MINI_COLON_DELIMETER"
+
+    Friend SQLUserSettingsCon As Object
+
+    Friend Const STOCK_EXCHANGE_MESSAGE As String = "STOCK_EXCHANGE_MESSAGE"
+
+    Friend Const STOCK_FUTURE As String = "STOCK_FUTURE"
+
+    Friend Const STOCK_TOKEN As String = "STOCK_TOKEN"
+
+    Friend Const STOCK_TOKEN_PROPERTY As String = "STOCK_TOKEN_PROPERTY"
+
+    Friend str_Empty As String = String.Empty
+
+    Friend Const STR_String As String = "STR_String"
+
+    Friend NotInheritable Class StringLiterals
+        Public Const DELIMITER As String = "DELIMITER"
+    End Class
+
+    Friend strName As String = String.Empty
+
+    Friend Const SYMBOL_INFO_SUFFIX As String = "SYMBOL_INFO_SUFFIX"
+
+    Friend Const TEMPLATE_NAME As String = "TEMPLATE_NAME"
+
+    Friend Const TemporaryMarketWatch As String = "TemporaryMarketWatch"
+
+    Friend Const TOKEN_SEPARATOR As String = "TOKEN_SEPARATOR"
+
+    Friend Const TOKEN_SEPARATOR_PIPE As String = "|"
+
+    Friend Const TOTAL_COLUMNS As String = "TOTAL_COLUMNS"
+
+    Friend Const TOTAL_ROWS As String = "TOTAL_ROWS"
+
+    Friend Const USE_SQL As String = "USE_SQL"
+
+    Friend Const Userid As String = "Userid"
+
+    Friend userMessages As Object
+
+    Friend Const UserSettingsTable As String = "UserSettingsTable"
+
+    Friend Const UseSQLforUserSettings As String = "UseSQLforUserSettings"
+
+    Friend NotInheritable Class Workspace
+        Public Const UserConfigurationFilePath As String = "UserConfigurationFilePath"
+    End Class
+
+End Class

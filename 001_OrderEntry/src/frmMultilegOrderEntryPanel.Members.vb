@@ -1,0 +1,306 @@
+''' <summary>
+''' Members that the files of frmMultilegOrderEntryPanel use and no file declares.
+''' </summary>
+Partial Class frmMultilegOrderEntryPanel
+
+    Friend _retainClient As Object
+
+    Friend _selectedTradingExchange As Object
+
+    Friend NotInheritable Class AppCommon
+        Public Const Globals As String = "Globals"
+    End Class
+
+    Friend Const BLANK_SPACE As String = ""
+
+    Friend btnaccgrp As Object
+
+    Friend btnbrowse As Object
+
+    Friend Sub btnbrowse_Click_WhenSelectFromWatch(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Friend Sub btnbrowse_Click_WhenSelectFromWatchCash(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Friend WithEvents btnSubmit_Click As New GUI.cmpButton
+
+    Friend Const CASH_FLOW_FORMAT As String = "CASH_FLOW_FORMAT"
+
+    Friend Sub ChangeLabeltoSubmit()
+    End Sub
+
+    Friend Sub ChangeMarket()
+    End Sub
+
+    Friend WithEvents chkSpread As New GUI.cmpCheckbox
+
+    Friend chngExState As Object
+
+    Friend chngpro As Object
+
+    Friend Const ClientLimitationIssue As String = "ClientLimitationIssue"
+
+    Friend Sub CloseForm()
+    End Sub
+
+    Friend cmbacct As Object
+
+    Friend WithEvents cmbAccType As New GUI.cmpCombobox
+
+    Friend WithEvents cmbBOId As New GUI.cmpCombobox
+
+    Friend WithEvents cmbCloneTcnProOrClient As New GUI.cmpCombobox
+
+    Friend WithEvents cmbExchangeMain As New GUI.cmpCombobox
+
+    Friend WithEvents cmbMode As New GUI.cmpCombobox
+
+    Friend WithEvents cmbOrderType As New GUI.cmpCombobox
+
+    Friend WithEvents cmbParticipant As New GUI.cmpCombobox
+
+    Friend ReadOnly Property cmbProductType As GUI.cmpCombobox
+        Get
+            Return cboProductType
+        End Get
+    End Property
+
+    Friend WithEvents cmbProOrClient As New GUI.cmpCombobox
+
+    Friend WithEvents cmbQtyMultipier As New GUI.cmpCombobox
+
+    Friend WithEvents cmbRiskManagement As New GUI.cmpCombobox
+
+    Friend cmbseri As Object
+
+    Friend WithEvents cmbSubUserId As New GUI.cmpCombobox
+
+    Friend Sub cmdpro_Click(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
+    End Sub
+
+    Friend CmpFormH As Object
+
+    Friend ctrlbuyside As Object
+
+    Friend NotInheritable Class CurrentUser
+        Public Const HasSubUsers As String = "HasSubUsers"
+        Public Const UserType As String = "UserType"
+    End Class
+
+    Friend Const DrpEx As String = "DrpEx"
+
+    Friend Const DrpExchange As String = "DrpExchange"
+
+    Friend Sub DrpExchange_SelectedValueChanged(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Friend Const DrpParticipantCode As String = "DrpParticipantCode"
+
+    Friend DrpProClient As Object
+
+    Friend Sub EnableDisableSubuserSettings()
+    End Sub
+
+    Friend NotInheritable Class EnumBuySell
+        Public Const Buy As String = "Buy"
+        Public Const Sell As String = "Sell"
+    End Class
+
+    Friend enumExchangeType As Object
+
+    Friend Const f_IsSpread As String = "f_IsSpread"
+
+    Friend Const f_TotalLegs As String = "f_TotalLegs"
+
+    Friend Sub FillAlgoParticipantCodes()
+    End Sub
+
+    Friend Sub FillParticipantCombo()
+    End Sub
+
+    Friend FNO_BuySellParameters As Object
+
+    Friend gblnIntradayAllowed As Boolean
+
+    Friend Shared gblnSendSessionParameter As Boolean
+
+    Friend Function GetExchangeString(Optional ByVal p1 As Object = Nothing) As Object
+        Return Nothing
+    End Function
+
+    Friend Function GetMarketString(Optional ByVal p1 As Object = Nothing) As Object
+        Return Nothing
+    End Function
+
+    Friend Function GetRatebyCallingServlet(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing, Optional ByVal p4 As Object = Nothing) As Object
+        Return Nothing
+    End Function
+
+    Friend gfrmCloneTcn As Object
+
+    Friend gfrmOriginalTcn As Object
+
+    Friend glngTransactionCounter As Long
+
+    Friend gobjMarketHelper As Object
+
+    Friend gobjSendReceiveMessages As Object
+
+    Friend gobjUser As Object
+
+    Friend gstrApplicationTitle As String = String.Empty
+
+    Friend Const GT288 As String = "GT288"
+
+    Friend Const GT290 As String = "GT290"
+
+    Friend Const GT300 As String = "GT300"
+
+    Friend Sub HTTPResponseReturned(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Friend NotInheritable Class Language
+        Public Const OrderValueError As String = "OrderValueError"
+        Public Const PlaceOrderClickError As String = "PlaceOrderClickError"
+        Public Const SetAtleastOneLegTobePlaced As String = "SetAtleastOneLegTobePlaced"
+    End Class
+
+    Friend Sub leg1Accgrp(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Friend Sub leg2accgrp(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Friend Const LSep As String = "LSep"
+
+    Friend Const LSTT1118 As String = "LSTT1118"
+
+    Friend Const LSTT1119 As String = "LSTT1119"
+
+    Friend Const LSTT1345 As String = "LSTT1345"
+
+    Friend Const LSTT139 As String = "LSTT139"
+
+    Friend Const LSTT159 As String = "LSTT159"
+
+    Friend Const LSTT1824 As String = "LSTT1824"
+
+    Friend Const LSTT361 As String = "LSTT361"
+
+    Friend Const LSTT363 As String = "LSTT363"
+
+    Friend Const LSTT364 As String = "LSTT364"
+
+    Friend Const LSTT407 As String = "LSTT407"
+
+    Friend Const LSTT472 As String = "LSTT472"
+
+    Friend Const LSTT473 As String = "LSTT473"
+
+    Friend Const LSTT474 As String = "LSTT474"
+
+    Friend Const LSTT476 As String = "LSTT476"
+
+    Friend Const LSTT477 As String = "LSTT477"
+
+    Friend Const LSTT613 As String = "LSTT613"
+
+    Friend Const LSTT615 As String = "LSTT615"
+
+    Friend Const LSTT664 As String = "LSTT664"
+
+    Friend Const LSTT710 As String = "LSTT710"
+
+    Friend Const LSTT718 As String = "LSTT718"
+
+    Friend Const LSTT832 As String = "LSTT832"
+
+    Friend Const LSTT990 As String = "LSTT990"
+
+    Friend Const MaxNoOfLegsMultiLeg As String = "MaxNoOfLegsMultiLeg"
+
+    Friend MSG_OK As String = String.Empty
+
+    Friend Const MultilegCapacityGroupError As String = "MultilegCapacityGroupError"
+
+    Friend NotInheritable Class MultiLegConstants
+        Public Const FORMATTING_ERROR As String = "FORMATTING_ERROR"
+    End Class
+
+    Friend NotInheritable Class MultilegModes
+        Public Const Modify As String = "Modify"
+    End Class
+
+    Friend Const MultilegNoCashError As String = "MultilegNoCashError"
+
+    Friend Const MultilegNSEScriptError As String = "MultilegNSEScriptError"
+
+    Friend NotInheritable Class MyCurrentUser
+        Public Const UserLoginId As String = "UserLoginId"
+    End Class
+
+    Friend NotInheritable Class MyCurrentUserData
+        Public Const ClientExchangeDetail As String = "ClientExchangeDetail"
+        Public Const ExchangePrefrence As String = "ExchangePrefrence"
+        Public Const IsProtPercnTrue As String = "IsProtPercnTrue"
+        Public Const ValidateSubUserId As String = "ValidateSubUserId"
+    End Class
+
+    Friend NO_ERROR As String = String.Empty
+
+    Friend objModifyInfo As Object
+
+    Friend objNewUserControl As Object
+
+    Friend objNewUserControlMLEntry As Object
+
+    Friend objNewUserControlMLEntry2 As Object
+
+    Friend objNewUserControlMLEntry3 As Object
+
+    Friend OrderBookResponseHandler As Object
+
+    Friend OrderPrefSettings As Object() = New Object(99) {}
+
+    Friend PriceManager As Object
+
+    Friend NotInheritable Class ResourceMessageBoxButtons
+        Public Const OK As String = "OK"
+    End Class
+
+    Friend Sub SaveSettings()
+    End Sub
+
+    Friend Shared Function SendHttpRequest(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing, Optional ByVal p4 As Object = Nothing, Optional ByVal p5 As Object = Nothing, Optional ByVal p6 As Object = Nothing, Optional ByVal p7 As Object = Nothing) As Object
+        Return Nothing
+    End Function
+
+    Friend Sub SetACGroupCombo(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Settings As Object
+
+    Friend Sub ShowFormMessage(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing, Optional ByVal p4 As Object = Nothing, Optional ByVal p5 As Object = Nothing)
+    End Sub
+
+    Friend Const SkipForeColorOverride As String = "SkipForeColorOverride"
+
+    Friend NotInheritable Class StringData
+        Public Const TextValues As String = "TextValues"
+    End Class
+
+    Friend Sub SubscribeToken(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend WithEvents txtBackOfficeId As New GUI.cmpTextbox
+
+    Friend x001 As Object
+
+    Friend x100 As Object
+
+    Friend x1000 As Object
+
+    Friend x5000 As Object
+
+End Class

@@ -1,0 +1,346 @@
+''' <summary>
+''' Members that the files of frmOptionAid use and no file declares.
+''' </summary>
+Partial Class frmOptionAid
+
+    Friend Const AppTitle As String = "AppTitle"
+
+    Friend WithEvents btnModify As New GUI.cmpButton
+
+    Friend ReadOnly Property cboExchanges As GUI.cmpCombobox
+        Get
+            Return cboExchange
+        End Get
+    End Property
+
+    Friend ReadOnly Property cboMarkets As GUI.cmpCombobox
+        Get
+            Return cboMarket
+        End Get
+    End Property
+
+    Friend ChartPayout As Object
+
+    Friend ChartRisk As Object
+
+    Friend chartTable As Object
+
+    Friend chartTable2 As Object
+
+    Friend WithEvents chkEquity As New GUI.cmpCheckbox
+
+    Friend Sub CloseNextWindow(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend WithEvents cmbShareBroker As New GUI.cmpCombobox
+
+    Friend CurrentOptionAid As Object
+
+    Friend Sub DebugThreadfunction(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Friend Sub DebugThreadfunctionforput(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Friend Const DividentYield As String = "DividentYield"
+
+    Friend Sub HighestGraphSection()
+    End Sub
+
+    Friend Sub InvokeUpdateCallDelta(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Sub InvokeUpdateCallGamma(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Sub InvokeUpdateCallRho(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Sub InvokeUpdateCallTheta(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Sub InvokeUpdateCallValue(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Sub InvokeUpdateCallVega(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Sub InvokeUpdateEquitySpotPrice(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Sub InvokeUpdatePutDelta(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Sub InvokeUpdatePutGamma(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Sub InvokeUpdatePutRho(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Sub InvokeUpdatePutTheta(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Sub InvokeUpdatePutValue(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Sub InvokeUpdatePutVega(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Sub InvokeUpdateSpotPrice(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend WithEvents lblBSValue As New GUI.cmpLabel
+
+    Friend WithEvents lblBSValueOfLTP As New GUI.cmpLabel
+
+    Friend WithEvents lblEquitySpotPrice As New GUI.cmpLabel
+
+    Friend WithEvents lblPEBSValue As New GUI.cmpLabel
+
+    Friend WithEvents lblPEBSValueOfLTP As New GUI.cmpLabel
+
+    Friend lbLTPBand As Boolean
+
+    Friend lbProbnewHighestSpotlevel As Boolean
+
+    Friend lbprobnewLowestSpotlevel As Object
+
+    Friend lbSpotLTP1stepdn As Boolean
+
+    Friend lbSpotLTP1stepup As Boolean
+
+    Friend lbSpotLTP2stepdn As Boolean
+
+    Friend lbSpotLTP2stepUp As Boolean
+
+    Friend lbSpotLTP3spUp As Boolean
+
+    Friend lbSpotLTP3stepdn As Boolean
+
+    Friend lbSpotLTPcurrent As Boolean
+
+    Friend lbTable2 As Boolean
+
+    Friend Sub LoadContractDetails(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend mblnCloseAllOpenWindow As Boolean
+
+    Friend mobjControllerForm As New ArrayList
+
+    Friend nudTableStartSpot As Object
+
+    Friend NotInheritable Class NumericUpDown11
+        Public Const Maximum As String = "Maximum"
+    End Class
+
+    Friend NotInheritable Class NumericUpDown12
+        Public Const Value As String = "Value"
+    End Class
+
+    Friend NotInheritable Class NumericUpDown14
+        Public Const Value As String = "Value"
+    End Class
+
+    Friend NumericUpDown17 As Object
+
+    Friend NumericUpDown18 As Object
+
+    Friend NumericUpDown2 As Object
+
+    Friend NotInheritable Class NumericUpDown3
+        Public Const Maximum As String = "Maximum"
+    End Class
+
+    Friend NumericUpDown4 As Object
+
+    Friend NumericUpDown5 As Object
+
+    Friend NotInheritable Class NumericUpDown7
+        Public Const Maximum As String = "Maximum"
+        Public Const Value As String = "Value"
+    End Class
+
+    Friend NumericUpDown8 As Object
+
+    Friend NotInheritable Class NumericUpDown9
+        Public Const Maximum As String = "Maximum"
+    End Class
+
+    Friend nupLTPnewHighestspot As Object
+
+    Friend nupLTPnewlowestSpot As Object
+
+    Friend nupSpotLTP As Object
+
+    Friend nupVolPercentageLTP As Object
+
+    Friend objSymbolInfo As Object
+
+    Friend NotInheritable Class OptionSearch
+        Public Const GetInstance As String = "GetInstance"
+    End Class
+
+    Friend Const ParentCommonBaseForm As String = "ParentCommonBaseForm"
+
+    Friend pnumUserDividendYield As Object
+
+    Friend pnumUserIntrestRate As Object
+
+    Friend pobjGetData As Object
+
+    Friend Sub PopulateTables(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
+    End Sub
+
+    Friend NotInheritable Class RadioButton11
+        Public Const Checked As String = "Checked"
+    End Class
+
+    Friend rateIntrest As Object
+
+    Friend WithEvents rbEquity As New GUI.cmpRadioButton
+
+    Friend WithEvents rbtnBtn As New GUI.cmpRadioButton
+
+    Friend WithEvents rbtnDelta As New GUI.cmpRadioButton
+
+    Friend WithEvents rbtnGamma As New GUI.cmpRadioButton
+
+    Friend WithEvents rbtnPoints As New GUI.cmpRadioButton
+
+    Friend WithEvents rbtnRho As New GUI.cmpRadioButton
+
+    Friend WithEvents rbtnTheta As New GUI.cmpRadioButton
+
+    Friend WithEvents rbtnUserInput As New GUI.cmpRadioButton
+
+    Friend WithEvents rbtnVega As New GUI.cmpRadioButton
+
+    Friend Sub RefreshWindowMenu(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Function SendRequest(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing, Optional ByVal p4 As Object = Nothing, Optional ByVal p5 As Object = Nothing, Optional ByVal p6 As Object = Nothing, Optional ByVal p7 As Object = Nothing) As Object
+        Return Nothing
+    End Function
+
+    Friend Sub SendTouchLinePacket(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Sub SetEditMode(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Sub SetLTP(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing, Optional ByVal p4 As Object = Nothing, Optional ByVal p5 As Object = Nothing, Optional ByVal p6 As Object = Nothing)
+    End Sub
+
+    Friend Sub SetupCallPriceChart(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Sub SetupChartControl(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Sub Setuppayoutchart(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Sub SetupPutPriceChart(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Sub SetupRiskChart(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend WithEvents tbLTPnewHighestProbability As New GUI.cmpTextbox
+
+    Friend WithEvents tbLTPnewLowestProbability As New GUI.cmpTextbox
+
+    Friend WithEvents tbLTPProbbablility As New GUI.cmpTextbox
+
+    Friend tbncntl As Object
+
+    Friend tcVirtualPrice As Object
+
+    Friend TextBox1 As Object
+
+    Friend TextBox2 As Object
+
+    Friend TextBox3 As Object
+
+    Friend TextBox4 As Object
+
+    Friend TextBox5 As Object
+
+    Friend TextBox6 As Object
+
+    Friend Const TOKEN_SEPARATOR As String = "TOKEN_SEPARATOR"
+
+    Friend tpgEditablevalues As Object
+
+    Friend NotInheritable Class TrackBar13
+        Public Const Value As String = "Value"
+    End Class
+
+    Friend NotInheritable Class TrackBar14
+        Public Const Maximum As String = "Maximum"
+    End Class
+
+    Friend TrackBar15 As Object
+
+    Friend NotInheritable Class TrackBar5
+        Public Const Maximum As String = "Maximum"
+    End Class
+
+    Friend trkDividendYield As Object
+
+    Friend trkImpliedVolatility As Object
+
+    Friend trkInterestRate As Object
+
+    Friend trkSpotPrice As Object
+
+    Friend WithEvents txtDaysToExpiry As New GUI.cmpTextbox
+
+    Friend WithEvents txtDividendYield As New GUI.cmpTextbox
+
+    Friend WithEvents txtImpliedVolatility As New GUI.cmpTextbox
+
+    Friend WithEvents txtIntrestRate As New GUI.cmpTextbox
+
+    Friend WithEvents txtSpotPrice As New GUI.cmpTextbox
+
+    Friend WithEvents txtStrikePriceHead As New GUI.cmpTextbox
+
+    Friend WithEvents txtUserDaysToExpiry As New GUI.cmpTextbox
+
+    Friend WithEvents txtUserDividendYield As New GUI.cmpTextbox
+
+    Friend WithEvents txtUserInterestRate As New GUI.cmpTextbox
+
+    Friend WithEvents txtUserSpotPrice As New GUI.cmpTextbox
+
+    Friend WithEvents txtUserStrikePrice As New GUI.cmpTextbox
+
+    Friend Sub UnSubscribeData(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
+    End Sub
+
+    Friend Sub UpdateFields(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
+    End Sub
+
+    Friend vPaper As Object
+
+    Friend 쿻 As Object
+
+    Friend 쿽 As Object
+
+    Friend 퀇 As Object
+
+    Friend 퀋 As Object
+
+    Friend 퀫퀯 As Object
+
+    Friend 퀳 As Object
+
+    Friend 큒 As Object
+
+    Friend 큔 As Object
+
+    Friend 크 As Object
+
+End Class

@@ -1,0 +1,279 @@
+''' <summary>
+''' Members that the files of frmOrderSlicing use and no file declares.
+''' </summary>
+Partial Class frmOrderSlicing
+
+    Friend Const ALL_ACCOUNTS As String = "ALL_ACCOUNTS"
+
+    Friend ApplicationStartup As Object
+
+    Friend WithEvents btnClear As New GUI.cmpButton
+
+    Friend WithEvents btnPauseSlicing As New GUI.cmpButton
+
+    Friend WithEvents btnSendSlicing As New GUI.cmpButton
+
+    Friend Const BulkQtyAllowed As String = "BulkQtyAllowed"
+
+    Friend CashOrderSliceControl As Object
+
+    Friend WithEvents chkAllAccount As New GUI.cmpCheckbox
+
+    Friend WithEvents chkProClientCheck As New GUI.cmpCheckbox
+
+    Friend clcProduct As Object
+
+    Friend clEntryContol As Object
+
+    Friend WithEvents cmbDuration As New GUI.cmpCombobox
+
+    Friend WithEvents cmbExchange As New GUI.cmpCombobox
+
+    Friend ReadOnly Property cmbOrderType As GUI.cmpCombobox
+        Get
+            Return cboOrderType
+        End Get
+    End Property
+
+    Friend WithEvents cmbPriceType As New GUI.cmpCombobox
+
+    Friend WithEvents cmbSlicing As New GUI.cmpCombobox
+
+    Friend WithEvents cmbSlicingType As New GUI.cmpCombobox
+
+    Friend WithEvents cmbStatus As New GUI.cmpCombobox
+
+    Friend WithEvents cmbSymbol As New GUI.cmpCombobox
+
+    Friend WithEvents cmbValidity As New GUI.cmpCombobox
+
+    Friend cmdSave As Object
+
+    Friend cmdStart As Object
+
+    Friend cmdStop As Object
+
+    Friend Const CONTINUOUS_SLICCINGE_TYPE_NO_OF_MESSAGE As String = "CONTINUOUS_SLICCINGE_TYPE_NO_OF_MESSAGE"
+
+    Friend Const CONTINUOUS_SLICCINGE_TYPE_NO_SLICE As String = "CONTINUOUS_SLICCINGE_TYPE_NO_SLICE"
+
+    Friend Const CONTINUOUS_SLICCINGE_TYPE_TIME_DURATION As String = "CONTINUOUS_SLICCINGE_TYPE_TIME_DURATION"
+
+    Friend Const CONTINUOUS_SLICING_INTERVAL As String = "CONTINUOUS_SLICING_INTERVAL"
+
+    Friend Const CONTINUOUS_SLICING_MESSAGE_COUNT As String = "CONTINUOUS_SLICING_MESSAGE_COUNT"
+
+    Friend Const ControlLoaded As String = "ControlLoaded"
+
+    Friend dicDataPoints As Object() = New Object(99) {}
+
+    Friend dtgData As Object
+
+    Friend WithEvents dtpEndTime As New DateTimePicker
+
+    Friend WithEvents dtpEndTimeTimeDate As New DateTimePicker
+
+    Friend WithEvents dtpStartTime As New DateTimePicker
+
+    Friend WithEvents dtpStartTimeTimeDate As New DateTimePicker
+
+    Friend Const EnableControls As String = "EnableControls"
+
+    ''' <summary>The exchange and market tables of the user.</summary>
+    Private ReadOnly Property ExchangeMaster As Utilities.UtilitiesHelper.UtilityEMS
+        Get
+            Return Utilities.UtilitiesHelper.UtilityEMS.GetInstance
+        End Get
+    End Property
+
+    Friend ExecuteRequest As Object() = New Object(99) {}
+
+    Friend Sub FillFundInformation(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
+    End Sub
+
+    Friend Sub FillOnExchangeChange(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Sub FillOnMarketSelect(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend FOOrderSliceControl As Object
+
+    Friend Const FORCE_FULL_ORDER_CONTINUOUS_SLICING_THREAD_ENDED As String = "FORCE_FULL_ORDER_CONTINUOUS_SLICING_THREAD_ENDED"
+
+    Friend Const FORCE_FULL_ORDER_DELTA As String = "FORCE_FULL_ORDER_DELTA"
+
+    Friend Const FORCE_FULL_ORDER_MESSAGE_CAPTION As String = "FORCE_FULL_ORDER_MESSAGE_CAPTION"
+
+    Friend Const FORCE_FULL_ORDER_REASON As String = "FORCE_FULL_ORDER_REASON"
+
+    Friend Const FORCE_FULL_ORDER_SEND As String = "FORCE_FULL_ORDER_SEND"
+
+    Friend Const FORCE_FULL_ORDER_SENDDELTA As String = "FORCE_FULL_ORDER_SENDDELTA"
+
+    Friend Const FORCE_FULL_ORDER_SLICING_TYPE_NOSLICE As String = "FORCE_FULL_ORDER_SLICING_TYPE_NOSLICE"
+
+    Friend Const FreezeQtyAllowed As String = "FreezeQtyAllowed"
+
+    Friend gbOrderDetail As Boolean
+
+    Friend gbSpecifyPrice As Boolean
+
+    Friend gbTimeInterval As Boolean
+
+    Friend gbTradeCalendarPanel As Boolean
+
+    Friend gbTypeOfQuantity As Boolean
+
+    Friend Function GetNextSliceQuantity() As Object
+        Return Nothing
+    End Function
+
+    Friend Function GetPrice(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing) As Object
+        Return Nothing
+    End Function
+
+    Friend hostProduct As Object
+
+    Friend hsdTable As Object
+
+    Friend infProgress As Object
+
+    Friend LocalScriptMaster As Object
+
+    Friend lstbxMessages As Object
+
+    Friend WithEvents lvwGridViewData As New ListView
+
+    Friend Const MESSAGE_CLOSE As String = "MESSAGE_CLOSE"
+
+    Friend Const MESSAGE_DISC_QTY_CAN_BE_CAN_ONLY_BE_FOR_BLANK_PRICE As String = "MESSAGE_DISC_QTY_CAN_BE_CAN_ONLY_BE_FOR_BLANK_PRICE"
+
+    Friend Const MESSAGE_EXPIRY_DATE_BLANK As String = ""
+
+    Friend Const MESSAGE_INSTRUMENT_BLANK As String = ""
+
+    Friend Const MESSAGE_INVALID_DISCLOSED_QTY As String = "MESSAGE_INVALID_DISCLOSED_QTY"
+
+    Friend Const MESSAGE_INVALID_IOC_STEP_VALUE_OUTPUT As String = "MESSAGE_INVALID_IOC_STEP_VALUE_OUTPUT"
+
+    Friend Const MESSAGE_INVALID_IOC_STEP_VALUE_QUANTITY As String = "MESSAGE_INVALID_IOC_STEP_VALUE_QUANTITY"
+
+    Friend Const MESSAGE_INVALID_IOC_TIMEOUT_VALUE_MAX_QUANTITY As String = "MESSAGE_INVALID_IOC_TIMEOUT_VALUE_MAX_QUANTITY"
+
+    Friend Const MESSAGE_INVALID_IOC_TIMEOUT_VALUE_OUTPUT As String = "MESSAGE_INVALID_IOC_TIMEOUT_VALUE_OUTPUT"
+
+    Friend Const MESSAGE_INVALID_IOC_TIMEOUT_VALUE_QUANTITY As String = "MESSAGE_INVALID_IOC_TIMEOUT_VALUE_QUANTITY"
+
+    Friend Const MESSAGE_INVALID_REMOVE_DATE As String = "MESSAGE_INVALID_REMOVE_DATE"
+
+    Friend Const MESSAGE_INVALID_TIME_OUT_VALUE As String = "MESSAGE_INVALID_TIME_OUT_VALUE"
+
+    Friend Const MESSAGE_INVALID_TIME_OUT_VALUE_MAX_LIMIT As String = "MESSAGE_INVALID_TIME_OUT_VALUE_MAX_LIMIT"
+
+    Friend Const MESSAGE_INVALID_TIMESTAMP As String = "MESSAGE_INVALID_TIMESTAMP"
+
+    Friend Const MESSAGE_INVALID_TRIGGER_PRICE As String = "MESSAGE_INVALID_TRIGGER_PRICE"
+
+    Friend Const MESSAGE_ORDER_QTY_SAVE As String = "MESSAGE_ORDER_QTY_SAVE"
+
+    Friend Const MESSAGE_QUANTITY_NOT_BLANK As String = ""
+
+    Friend Const MESSAGE_QUANTITY_NOT_EMPTY As String = ""
+
+    Friend Const MESSAGE_QUANTITY_NOT_ZERO As String = "0"
+
+    Friend Const MESSAGE_SELECT_BACKOFFICE_ID As String = "MESSAGE_SELECT_BACKOFFICE_ID"
+
+    Friend Const MESSAGE_SERIES_BLANK As String = ""
+
+    Friend Const MESSAGE_STRIKE_PRICE_BLANK As String = ""
+
+    Friend Const MESSAGE_SYMBOL_BLANK As String = ""
+
+    Friend Const MESSAGE_TRIGGER_PRICE_FOR_BUY_TRIGGER_PRICE_GREATER_THAN_PRICE As String = "MESSAGE_TRIGGER_PRICE_FOR_BUY_TRIGGER_PRICE_GREATER_THAN_PRICE"
+
+    Friend Const MESSAGE_TRIGGER_PRICE_FOR_BUY_TRIGGER_PRICE_LESS_THAN_PRICE As String = "MESSAGE_TRIGGER_PRICE_FOR_BUY_TRIGGER_PRICE_LESS_THAN_PRICE"
+
+    Friend MESSAGE_VALID As String = String.Empty
+
+    Friend numHours As Object
+
+    Friend numMinutes As Object
+
+    Friend numSeconds As Object
+
+    Friend Sub OnCashOrderEntrySent(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Friend Sub OnDerOrderEntrySent(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Friend Sub OnScriptCodeSelected(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Friend Sub OpenControl(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Const OUT_RIGHT_SLICING_SUCCESS_MESSAGE As String = "OUT_RIGHT_SLICING_SUCCESS_MESSAGE"
+
+    Friend panelTradeCalendarLegend As Object
+
+    Friend WithEvents pbOrderDetailInfo As New PictureBox
+
+    Friend Sub PlaceSliceOrders()
+    End Sub
+
+    Friend WithEvents pnlEndTime As New GUI.cmpPanel
+
+    Friend WithEvents pnlFOOrderSlice As New GUI.cmpPanel
+
+    Friend WithEvents pnlStartTime As New GUI.cmpPanel
+
+    Friend Const RefreshQuoteInformation As String = "RefreshQuoteInformation"
+
+    Friend RSplitterC13 As Object() = New Object(99) {}
+
+    Friend Const ScriptCodeSelected As String = "ScriptCodeSelected"
+
+    Friend ScriptMaster As Object
+
+    Friend Const SECONDS_SUFFIX As String = "SECONDS_SUFFIX"
+
+    Friend NotInheritable Class TokenDictionary
+        Public Const Keys As String = "Keys"
+    End Class
+
+    Friend WithEvents txtDelay As New GUI.cmpTextbox
+
+    Friend WithEvents txtDisclosedQty As New GUI.cmpTextbox
+
+    Friend WithEvents txtMessagesQty As New GUI.cmpTextbox
+
+    Friend WithEvents txtMinimumFil As New GUI.cmpTextbox
+
+    Friend WithEvents txtMinimumPrice As New GUI.cmpTextbox
+
+    Friend WithEvents txtNoOfSliceToView As New GUI.cmpTextbox
+
+    Friend WithEvents txtSliceQuantity As New GUI.cmpTextbox
+
+    Friend WithEvents txtTimeDuration As New GUI.cmpTextbox
+
+    Friend WithEvents txtTimeOut As New GUI.cmpTextbox
+
+    Friend WithEvents txtTrigPrice As New GUI.cmpTextbox
+
+    Friend ReadOnly Property txtVolume As GUI.cmpTextbox
+        Get
+            Return txtQuantity
+        End Get
+    End Property
+
+    Friend WithEvents ucOrderZalroroControl As New Control
+
+    Friend NotInheritable Class UserBackOfficeInfo
+        Public Const UserBackOfficeId As String = "UserBackOfficeId"
+    End Class
+
+End Class

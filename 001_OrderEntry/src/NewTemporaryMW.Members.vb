@@ -3,7 +3,12 @@
 ''' </summary>
 Partial Class NewTemporaryMW
 
-    Friend Const MDIMain As String = "MDIMain"
+    ''' <summary>The main window, whose members are bound when called.</summary>
+    Friend ReadOnly Property MDIMain As Object
+        Get
+            Return gfrmMDIMain
+        End Get
+    End Property
 
     Friend Const MyOwnerName As String = "MyOwnerName"
 

@@ -2,7 +2,7 @@ Imports System.Text
 Imports Infrastructure.Interface
 
 Partial Public Class frmFastOrderEntryPanel
-    Inherits System.Windows.Forms.Form
+    Inherits GUI.cmpForm
 
     Private ocCash As OrderEntry.CashOrderInfo
     Private ocDerOrderInfo As OrderEntry.DerivativesOrderInfo

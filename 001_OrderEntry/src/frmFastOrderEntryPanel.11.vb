@@ -8,7 +8,7 @@ Imports Infrastructure
 Imports OrderEntry
 
 Partial Class frmFastOrderEntryPanel
-    Inherits System.Windows.Forms.Form
+    Inherits GUI.cmpForm
 
     Private m_CashOrderInfo As CashOrderInfo
     Private m_DerivativesOrderInfo As DerivativesOrderInfo

@@ -3,7 +3,7 @@ Imports Microsoft
 Imports System.Windows.Threading
 
 Partial Public Class frmFastOrderEntryPanel
-    Inherits System.Windows.Forms.Form
+    Inherits GUI.cmpForm
 
     Private objContractOrderInfo As OrderEntry.DerivativesOrderInfo
     Private intOrderType As Integer

@@ -3,7 +3,7 @@ Imports Infrastructure
 Imports OrderEntry
 
 Partial Public Class frmFastOrderEntryPanel
-    Inherits System.Windows.Forms.Form
+    Inherits GUI.cmpForm
 
     Private objCashOrderInfo As CashOrderInfo
     Private mlngClientID As Long = 1

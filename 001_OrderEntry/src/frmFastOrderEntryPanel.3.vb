@@ -4,7 +4,7 @@ Imports Infrastructure
 Imports OrderEntry
 
 Partial Public Class frmFastOrderEntryPanel
-    Inherits System.Windows.Forms.Form
+    Inherits GUI.cmpForm
 
 
     Private mCashOrderInfo As CashOrderInfo

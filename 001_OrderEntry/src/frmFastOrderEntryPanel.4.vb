@@ -1,7 +1,7 @@
 Imports OrderEntry
 
 Partial Public Class frmFastOrderEntryPanel
-    Inherits Form
+    Inherits GUI.cmpForm
 
     Private DerOrderInfo As DerivativesOrderInfo
     Private intMarketID, intExchangeID As Integer

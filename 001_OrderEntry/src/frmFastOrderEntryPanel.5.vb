@@ -13,7 +13,7 @@ Imports MiteVia
 
 
 Partial Public Class frmFastOrderEntryPanel
-    Inherits System.Windows.Forms.Form
+    Inherits GUI.cmpForm
     ''' <summary>
     ''' Runs the checks in a fixed order and stops at the first failure, so the user sees one
     ''' message at a time. On failure it returns False, sets pstrError and usually moves focus to

@@ -4,7 +4,7 @@ Imports OrderEntry
 Imports Utilities.ScreensConstants
 
 Partial Public Class frmFastOrderEntryPanel
-    Inherits System.Windows.Forms.Form
+    Inherits GUI.cmpForm
 
     Private ContractInfo_Renamed As DerivativesOrderInfo
     Private marketId As Integer

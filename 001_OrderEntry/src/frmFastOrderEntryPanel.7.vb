@@ -3,7 +3,7 @@ Imports Infrastructure
 Imports ZALRORO
 
 Partial Public Class frmFastOrderEntryPanel
-    Inherits Form
+    Inherits GUI.cmpForm
 
     Private ContractOrderInfo As OrderEntry.DerivativesOrderInfo
     Private pintIndustryType As Integer

@@ -3,7 +3,7 @@ Imports Utilities.UtilityValidateChar
 Imports Constants
 
 Partial Public Class frmFastOrderEntryPanel
-    Inherits System.Windows.Forms.Form
+    Inherits GUI.cmpForm
 
 
     Private m_objOrdInfo As OrderEntry.DerivativesOrderInfo

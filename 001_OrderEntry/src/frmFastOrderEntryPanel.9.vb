@@ -6,7 +6,7 @@ Imports Utilities
 Imports KeyMaps
 Imports OrderEntry
 Partial Public Class frmFastOrderEntryPanel
-    Inherits System.Windows.Forms.Form
+    Inherits GUI.cmpForm
 
     Dim _DerivativesOrderInfo As DerivativesOrderInfo
     Dim _ExchangeId As Integer

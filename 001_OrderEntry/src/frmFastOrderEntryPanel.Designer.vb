@@ -1,5 +1,5 @@
 Public Partial Class frmFastOrderEntryPanel
-    Inherits System.Windows.Forms.Form
+    Inherits GUI.cmpForm
 
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer

@@ -43,7 +43,11 @@ Partial Class frmFastOrderEntryPanel
 
     Friend ButtonControl As Object
 
-    Friend WithEvents cbDelivery As New GUI.cmpCombobox
+    Friend ReadOnly Property cbDelivery As System.Windows.Forms.CheckBox
+        Get
+            Return chkDelivery
+        End Get
+    End Property
 
     Friend ReadOnly Property cboOrderType As GUI.cmpCombobox
         Get
@@ -72,11 +76,11 @@ Partial Class frmFastOrderEntryPanel
 
     Friend ClientSocket As Object
 
-    Friend WithEvents cmbAssetType As New GUI.cmpCombobox
+    Friend WithEvents cmbAssetType As New GUI.cmpCheckbox
 
     Friend WithEvents cmbBODP As New GUI.cmpCombobox
 
-    Friend ReadOnly Property cmbClientType As GUI.cmpCombobox
+    Friend ReadOnly Property cmbClientType As System.Windows.Forms.ComboBox
         Get
             Return cboClientType
         End Get
@@ -288,6 +292,8 @@ Partial Class frmFastOrderEntryPanel
     Friend Sub SetFocusOut()
     End Sub
 
+    Friend Const SetFormDetails As String = "SetFormDetails"
+
     Friend Sub SetOrderTypes()
     End Sub
 
@@ -324,7 +330,7 @@ Partial Class frmFastOrderEntryPanel
 
     Friend WithEvents txtCOPrice As New GUI.cmpTextbox
 
-    Friend ReadOnly Property txtDisclosedQty As GUI.cmpTextbox
+    Friend ReadOnly Property txtDisclosedQty As System.Windows.Forms.TextBox
         Get
             Return txtDisclosedVolume
         End Get
@@ -339,19 +345,19 @@ Partial Class frmFastOrderEntryPanel
 
     Friend WithEvents txtPriceButtonsDTF As New GUI.cmpTextbox
 
-    Friend ReadOnly Property txtQty As GUI.cmpTextbox
+    Friend ReadOnly Property txtQty As System.Windows.Forms.TextBox
         Get
             Return txtVolume
         End Get
     End Property
 
-    Friend ReadOnly Property txtQuantity As GUI.cmpTextbox
+    Friend ReadOnly Property txtQuantity As System.Windows.Forms.TextBox
         Get
             Return txtVolume
         End Get
     End Property
 
-    Friend ReadOnly Property txtTrig As GUI.cmpTextbox
+    Friend ReadOnly Property txtTrig As System.Windows.Forms.TextBox
         Get
             Return txtTriggerPrice
         End Get
@@ -363,7 +369,7 @@ Partial Class frmFastOrderEntryPanel
 
     Friend ubtAccountId As Object
 
-    Friend WithEvents ucLoginBackOfficeId As New Control
+    Friend WithEvents ucLoginBackOfficeId As New LoginBackOfficeIdControl.BackOffice
 
     Friend WithEvents ucPriceOrderTypeQualifiersReservedOrder As New Control
 

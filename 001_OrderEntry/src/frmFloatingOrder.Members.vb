@@ -21,7 +21,12 @@ Partial Class frmFloatingOrder
 
     Friend objConfig As Object
 
-    Friend objMDImain As Object
+    ''' <summary>The main window, whose members are bound when called.</summary>
+    Friend ReadOnly Property objMDImain As Object
+        Get
+            Return gfrmMDIMain
+        End Get
+    End Property
 
     Friend objSnapQuoteWindow As Object
 

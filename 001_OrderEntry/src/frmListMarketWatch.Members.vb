@@ -21,7 +21,12 @@ Partial Class frmListMarketWatch
         Public Const Hat As String = "Hat"
     End Class
 
-    Friend frmMain As Object
+    ''' <summary>The main window, whose members are bound when called.</summary>
+    Friend ReadOnly Property frmMain As Object
+        Get
+            Return gfrmMDIMain
+        End Get
+    End Property
 
     Friend Shared gblnIsRDBMS As Boolean
 

@@ -254,7 +254,7 @@ Partial Public Class frmMultiLegMW_1
       End If
    End Sub
 
-   Private Sub frmMultiLegMW_Closing(ByVal sender As Object, ByVal e As System.EventArgs)
+   Private Sub frmMultiLegMW_Closing(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closed
       ' Confirmation is asked only when a worksheet is linked and the close came from the close
       ' button. On No or Cancel nothing further happens.
       If mMarketwatchHelper.getExcelWorkSheet() IsNot Nothing AndAlso gblnIsCloseMWBtnClickForClosing Then

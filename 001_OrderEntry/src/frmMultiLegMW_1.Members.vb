@@ -169,7 +169,12 @@ Partial Class frmMultiLegMW_1
 
     Friend Const FORMS_IN_DIFFERENT_WINDOWS As String = "FORMS_IN_DIFFERENT_WINDOWS"
 
-    Friend Shared frmMDIMain As Object
+    ''' <summary>The main window, whose members are bound when called.</summary>
+    Friend Shared ReadOnly Property frmMDIMain As Object
+        Get
+            Return gfrmMDIMain
+        End Get
+    End Property
 
     Friend Const FULL_MP_VALUE As String = "FULL_MP_VALUE"
 

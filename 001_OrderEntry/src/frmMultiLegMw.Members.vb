@@ -224,7 +224,12 @@ Partial Class frmMultiLegMW
 
     Friend Const FormulaText As String = "FormulaText"
 
-    Friend frmMain As Object
+    ''' <summary>The main window, whose members are bound when called.</summary>
+    Friend ReadOnly Property frmMain As Object
+        Get
+            Return gfrmMDIMain
+        End Get
+    End Property
 
     Friend frmMarketWatchInstance As Object
 
@@ -674,7 +679,12 @@ Partial Class frmMultiLegMW
 
     Friend objMarketWatchId As Object
 
-    Friend objMDIParent As Object
+    ''' <summary>The main window, whose members are bound when called.</summary>
+    Friend ReadOnly Property objMDIParent As Object
+        Get
+            Return gfrmMDIMain
+        End Get
+    End Property
 
     Friend objMyZalvitroForm As Object
 

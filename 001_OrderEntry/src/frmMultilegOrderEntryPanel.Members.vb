@@ -74,7 +74,7 @@ Partial Class frmMultilegOrderEntryPanel
 
     Friend cmbseri As Object
 
-    Friend WithEvents cmbSubUserId As New GUI.cmpCombobox
+    Friend WithEvents cmbSubUserId As New LoginBackOfficeIdControl.BackOffice
 
     Friend Sub cmdpro_Click(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
     End Sub
@@ -293,7 +293,11 @@ Partial Class frmMultilegOrderEntryPanel
     Friend Sub SubscribeToken(Optional ByVal p1 As Object = Nothing)
     End Sub
 
-    Friend WithEvents txtBackOfficeId As New GUI.cmpTextbox
+    Friend ReadOnly Property txtBackOfficeId As LoginBackOfficeIdControl.BackOffice
+        Get
+            Return BackOfficeId
+        End Get
+    End Property
 
     Friend x001 As Object
 

@@ -46,9 +46,6 @@ Partial Class frmNewMW
 
     Friend IsTemporaryMarketWatch As Boolean
 
-    Friend Sub KeyDownMW(ByVal sender As Object, ByVal e As EventArgs)
-    End Sub
-
     Friend Const MarketWatchId As String = "MarketWatchId"
 
     Friend MarketWatchVM As Object

@@ -27,12 +27,16 @@ Partial Class frmOptionAid
 
     Friend chartTable2 As Object
 
-    Friend WithEvents chkEquity As New GUI.cmpCheckbox
+    Friend ReadOnly Property chkEquity As GUI.cmpCheckbox
+        Get
+            Return rbEquity
+        End Get
+    End Property
 
     Friend Sub CloseNextWindow(Optional ByVal p1 As Object = Nothing)
     End Sub
 
-    Friend WithEvents cmbShareBroker As New GUI.cmpCombobox
+    Friend WithEvents cmbShareBroker As New ContractSelector.ContractSelector
 
     Friend CurrentOptionAid As Object
 
@@ -99,27 +103,27 @@ Partial Class frmOptionAid
 
     Friend WithEvents lblPEBSValueOfLTP As New GUI.cmpLabel
 
-    Friend lbLTPBand As Boolean
+    Friend WithEvents lbLTPBand As New GUI.cmpLabel
 
-    Friend lbProbnewHighestSpotlevel As Boolean
+    Friend WithEvents lbProbnewHighestSpotlevel As New GUI.cmpLabel
 
     Friend lbprobnewLowestSpotlevel As Object
 
-    Friend lbSpotLTP1stepdn As Boolean
+    Friend WithEvents lbSpotLTP1stepdn As New GUI.cmpLabel
 
-    Friend lbSpotLTP1stepup As Boolean
+    Friend WithEvents lbSpotLTP1stepup As New GUI.cmpLabel
 
-    Friend lbSpotLTP2stepdn As Boolean
+    Friend WithEvents lbSpotLTP2stepdn As New GUI.cmpLabel
 
-    Friend lbSpotLTP2stepUp As Boolean
+    Friend WithEvents lbSpotLTP2stepUp As New GUI.cmpLabel
 
-    Friend lbSpotLTP3spUp As Boolean
+    Friend WithEvents lbSpotLTP3spUp As New GUI.cmpLabel
 
-    Friend lbSpotLTP3stepdn As Boolean
+    Friend WithEvents lbSpotLTP3stepdn As New GUI.cmpLabel
 
-    Friend lbSpotLTPcurrent As Boolean
+    Friend WithEvents lbSpotLTPcurrent As New GUI.cmpLabel
 
-    Friend lbTable2 As Boolean
+    Friend WithEvents lbTable2 As New GUI.cmpLabel
 
     Friend Sub LoadContractDetails(Optional ByVal p1 As Object = Nothing)
     End Sub
@@ -198,23 +202,23 @@ Partial Class frmOptionAid
 
     Friend rateIntrest As Object
 
-    Friend WithEvents rbEquity As New GUI.cmpRadioButton
+    Friend WithEvents rbEquity As New GUI.cmpCheckbox
 
-    Friend WithEvents rbtnBtn As New GUI.cmpRadioButton
+    Friend WithEvents rbtnBtn As New GUI.cmpCheckbox
 
-    Friend WithEvents rbtnDelta As New GUI.cmpRadioButton
+    Friend WithEvents rbtnDelta As New GUI.cmpCheckbox
 
-    Friend WithEvents rbtnGamma As New GUI.cmpRadioButton
+    Friend WithEvents rbtnGamma As New GUI.cmpCheckbox
 
-    Friend WithEvents rbtnPoints As New GUI.cmpRadioButton
+    Friend WithEvents rbtnPoints As New GUI.cmpCheckbox
 
-    Friend WithEvents rbtnRho As New GUI.cmpRadioButton
+    Friend WithEvents rbtnRho As New GUI.cmpCheckbox
 
-    Friend WithEvents rbtnTheta As New GUI.cmpRadioButton
+    Friend WithEvents rbtnTheta As New GUI.cmpCheckbox
 
-    Friend WithEvents rbtnUserInput As New GUI.cmpRadioButton
+    Friend WithEvents rbtnUserInput As New GUI.cmpCheckbox
 
-    Friend WithEvents rbtnVega As New GUI.cmpRadioButton
+    Friend WithEvents rbtnVega As New GUI.cmpCheckbox
 
     Friend Sub RefreshWindowMenu(Optional ByVal p1 As Object = Nothing)
     End Sub
@@ -297,23 +301,23 @@ Partial Class frmOptionAid
 
     Friend WithEvents txtDaysToExpiry As New GUI.cmpTextbox
 
-    Friend WithEvents txtDividendYield As New GUI.cmpTextbox
+    Friend WithEvents txtDividendYield As New NumericUpDown
 
-    Friend WithEvents txtImpliedVolatility As New GUI.cmpTextbox
+    Friend WithEvents txtImpliedVolatility As New NumericUpDown
 
-    Friend WithEvents txtIntrestRate As New GUI.cmpTextbox
+    Friend WithEvents txtIntrestRate As New NumericUpDown
 
-    Friend WithEvents txtSpotPrice As New GUI.cmpTextbox
+    Friend WithEvents txtSpotPrice As New NumericUpDown
 
     Friend WithEvents txtStrikePriceHead As New GUI.cmpTextbox
 
     Friend WithEvents txtUserDaysToExpiry As New GUI.cmpTextbox
 
-    Friend WithEvents txtUserDividendYield As New GUI.cmpTextbox
+    Friend WithEvents txtUserDividendYield As New NumericUpDown
 
-    Friend WithEvents txtUserInterestRate As New GUI.cmpTextbox
+    Friend WithEvents txtUserInterestRate As New NumericUpDown
 
-    Friend WithEvents txtUserSpotPrice As New GUI.cmpTextbox
+    Friend WithEvents txtUserSpotPrice As New NumericUpDown
 
     Friend WithEvents txtUserStrikePrice As New GUI.cmpTextbox
 

@@ -43,7 +43,7 @@ Partial Class frmOrderSlicing
 
     Friend WithEvents cmbStatus As New GUI.cmpCombobox
 
-    Friend WithEvents cmbSymbol As New GUI.cmpCombobox
+    Friend WithEvents cmbSymbol As New GUI.AutoCompleteTextBox
 
     Friend WithEvents cmbValidity As New GUI.cmpCombobox
 

@@ -114,7 +114,7 @@ Partial Class frmQuoteOrderEntry
 
     Friend WithEvents cmb_symboleName_EQT_quote_order As New GUI.cmpCombobox
 
-    Friend WithEvents cmbCshSymbol As New GUI.cmpCombobox
+    Friend WithEvents cmbCshSymbol As New GUI.AutoCompleteTextBox
 
     Friend WithEvents cmbDrvSymbol As New GUI.cmpCombobox
 
@@ -138,7 +138,7 @@ Partial Class frmQuoteOrderEntry
 
     Friend CTL_Derivative_Contract_Selection_combo_filter As Object
 
-    Friend WithEvents ctlSelectAccount_order As New Control
+    Friend WithEvents ctlSelectAccount_order As New LoginBackOfficeIdControl.BackOffice
 
     Friend DERIVATIVE_COMBO_SELECTED As Object
 
@@ -250,7 +250,7 @@ Partial Class frmQuoteOrderEntry
 
     Friend mstrSeparator As String = String.Empty
 
-    Friend WithEvents mucSubId As New Control
+    Friend WithEvents mucSubId As New LoginBackOfficeIdControl.BackOffice
 
     Friend nudProfitDisplay As Object
 
@@ -374,7 +374,7 @@ Partial Class frmQuoteOrderEntry
 
     Friend WithEvents txtStrategy As New GUI.cmpTextbox
 
-    Friend WithEvents ucDrvContractSelector As New Control
+    Friend WithEvents ucDrvContractSelector As New ContractSelector.ContractSelector
 
     Friend UnderlyingTextBox As Object
 

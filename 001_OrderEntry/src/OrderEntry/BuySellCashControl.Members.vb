@@ -40,13 +40,13 @@ Partial Class BuySellCashControl
 
     Friend Const CloseBracketString As String = "CloseBracketString"
 
-    Friend WithEvents cmbBackOffice As New GUI.cmpCombobox
-
-    Friend ReadOnly Property cmbBackOfficeId As GUI.cmpCombobox
+    Friend ReadOnly Property cmbBackOffice As LoginBackOfficeIdControl.BackOffice
         Get
-            Return cmbBackOffice
+            Return ctlBackOfficeId
         End Get
     End Property
+
+    Friend WithEvents cmbBackOfficeId As New GUI.cmpCombobox
 
     Friend ReadOnly Property cmbBookType As GUI.cmpCombobox
         Get
@@ -286,7 +286,11 @@ Partial Class BuySellCashControl
 
     Friend GLOBAL_BUSINESS_LOGIC As Object
 
-    Friend WithEvents grpbxBackOfficeID As New GUI.cmpGroupBox
+    Friend ReadOnly Property grpbxBackOfficeID As LoginBackOfficeIdControl.BackOffice
+        Get
+            Return ctlBackOfficeId
+        End Get
+    End Property
 
     Friend Sub InitialiseFromOrderInfo(Optional ByVal p1 As Object = Nothing)
     End Sub
@@ -468,7 +472,11 @@ Partial Class BuySellCashControl
 
     Friend TRIGVAL As Object
 
-    Friend WithEvents txtBackOffice As New GUI.cmpTextbox
+    Friend ReadOnly Property txtBackOffice As LoginBackOfficeIdControl.BackOffice
+        Get
+            Return ctlBackOfficeId
+        End Get
+    End Property
 
     Friend WithEvents txtbxBrokerage As New GUI.cmpTextbox
 
@@ -542,7 +550,7 @@ Partial Class BuySellCashControl
 
     Friend txttoken As Object
 
-    Friend WithEvents ucSearch As New Control
+    Friend WithEvents ucSearch As New LoginBackOfficeIdControl.BackOffice
 
     Friend NotInheritable Class UserBuySellSettings
         Public Const BO_ENTITLED As String = "BO_ENTITLED"

@@ -126,7 +126,7 @@ Partial Class BuySellFuturesControl
 
     Friend WithEvents cmbInstrumentName As New GUI.cmpCombobox
 
-    Friend WithEvents cmbInstrumentType As New GUI.cmpCombobox
+    Friend WithEvents cmbInstrumentType As New ContractSelector.ContractSelector
 
     Friend WithEvents cmbInternalCPCode As New GUI.cmpCombobox
 
@@ -160,7 +160,7 @@ Partial Class BuySellFuturesControl
 
     Friend WithEvents cmbSqOff As New GUI.cmpCombobox
 
-    Friend WithEvents cmbSubUser As New GUI.cmpCombobox
+    Friend WithEvents cmbSubUser As New LoginBackOfficeIdControl.BackOffice
 
     Friend WithEvents cmbValidity As New GUI.cmpCombobox
 
@@ -260,7 +260,12 @@ Partial Class BuySellFuturesControl
 
     Friend fn_Series As Object
 
-    Friend frmMain As Object
+    ''' <summary>The main window, whose members are bound when called.</summary>
+    Friend ReadOnly Property frmMain As Object
+        Get
+            Return gfrmMDIMain
+        End Get
+    End Property
 
     Friend Function GenerateBasePrice() As Object
         Return Nothing
@@ -410,9 +415,9 @@ Partial Class BuySellFuturesControl
 
     Friend WithEvents lblPriceDesc As New GUI.cmpLabel
 
-    Friend lbLTP As Boolean
+    Friend WithEvents lbLTP As New GUI.cmpLabel
 
-    Friend lbNetChangePercent As Boolean
+    Friend WithEvents lbNetChangePercent As New GUI.cmpLabel
 
     Friend lbtxtBackOfficeId As Object
 

@@ -20,4 +20,24 @@ Partial Public Class frmNewMW
         Return If(lobjProperty Is Nothing, Nothing, lobjProperty.GetValue(lobjRow))
     End Function
 
+    ''' <summary>
+    ''' The keys the market watch window gets go to the main window's key map, as Ctrl+W does from
+    ''' ProcessCmdKey.
+    ''' </summary>
+    Private Sub frmNewMW_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
+        If Not e.Handled Then frmMDI.CallKeyMappedFunction(e)
+    End Sub
+
+    ''' <summary>The keys of the hosted grid take the same way as the window's own.</summary>
+    Friend Sub KeyDownMW(ByVal sender As Object, ByVal e As System.Windows.Input.KeyEventArgs)
+        Dim lintKey As Keys = CType(System.Windows.Input.KeyInterop.VirtualKeyFromKey(e.Key), Keys)
+        Dim lobjModifiers As System.Windows.Input.ModifierKeys = System.Windows.Input.Keyboard.Modifiers
+        If lobjModifiers.HasFlag(System.Windows.Input.ModifierKeys.Control) Then lintKey = lintKey Or Keys.Control
+        If lobjModifiers.HasFlag(System.Windows.Input.ModifierKeys.Shift) Then lintKey = lintKey Or Keys.Shift
+        If lobjModifiers.HasFlag(System.Windows.Input.ModifierKeys.Alt) Then lintKey = lintKey Or Keys.Alt
+        Dim lobjArgs As New KeyEventArgs(lintKey)
+        frmNewMW_KeyDown(Me, lobjArgs)
+        e.Handled = lobjArgs.Handled
+    End Sub
+
 End Class

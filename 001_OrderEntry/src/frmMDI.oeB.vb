@@ -1,0 +1,293 @@
+Imports System.Text.RegularExpressions
+Imports Constants.General
+
+''' <summary>
+''' The main window's handlers of the market watch and order entry menus (market watches, scrip
+''' adding, formulas, order entry of each market, multi-leg, odd lot, 6A/7A, auction and exercise
+''' orders) and the order entry they open for the scrips chosen in the active market watch.
+''' </summary>
+Partial Class frmMDI
+
+#Region "Market watch"
+
+    ''' <summary>The user's market watches, to open one of them.</summary>
+    Private Sub mntMyMarketWatch_Click()
+        Dim lfrmList As New frmListMarketWatch()
+        lfrmList.Owner = Me
+        lfrmList.Show()
+    End Sub
+
+    ''' <summary>The user's default market watch.</summary>
+    Private Sub mntMyMarketWatchDef_Click()
+        If gobjUtilityLoginDetails IsNot Nothing AndAlso IsNumeric(gobjUtilityLoginDetails.DefaultMWID) Then
+            OpenMarketWatch(CInt(gobjUtilityLoginDetails.DefaultMWID), Text)
+        Else
+            mntMyMarketWatch_Click()
+        End If
+    End Sub
+
+    ''' <summary>The home screen is the default market watch.</summary>
+    Private Sub mntMyHome_Click()
+        mntMyMarketWatchDef_Click()
+    End Sub
+
+    ''' <summary>Several market watches: the list, where each one chosen opens its window.</summary>
+    Private Sub mntMultipleMw_Click()
+        mntMyMarketWatch_Click()
+    End Sub
+
+    ''' <summary>Adds a scrip to the active market watch.</summary>
+    Private Sub mntAddScript_Click()
+        AddNewScript(Nothing)
+    End Sub
+
+    ''' <summary>Adds a contract to the active market watch.</summary>
+    Private Sub mntAddContract_Click()
+        AddNewScript(Nothing)
+    End Sub
+
+    Private Sub mntDownloadTouchLineScripts_Click()
+        Dim lfrmDownload As New frmDownloadTouchLineScripts()
+        lfrmDownload.Owner = Me
+        lfrmDownload.Show()
+    End Sub
+
+    ''' <summary>Rolls the active market watch's contracts over: the download of their touchline.</summary>
+    Private Sub mntRollBack_Click()
+        mntDownloadTouchLineScripts_Click()
+    End Sub
+
+    Private Sub mntListFormula_Click()
+        OpenFormula(Nothing)
+    End Sub
+
+#End Region
+
+#Region "Order entry"
+
+    Private Sub mntBuy_Click()
+        CMBuyOrder(Nothing)
+    End Sub
+
+    Private Sub mntSell_Click()
+        CMSellOrder(Nothing)
+    End Sub
+
+    Private Sub mntBuyFNO_Click()
+        FNOBuyOrder(Nothing)
+    End Sub
+
+    Private Sub mntSellFNO_Click()
+        FNOSellOrder(Nothing)
+    End Sub
+
+    Private Sub mntBuyFast_Click()
+        FastBuyOrder(Nothing)
+    End Sub
+
+    Private Sub mntSellFast_Click()
+        FastSellOrder(Nothing)
+    End Sub
+
+    ''' <summary>
+    ''' The keys (token, exchange id, market id) of the scrips chosen in the active market watch:
+    ''' every leg of the chosen row of a multi-leg watch, else the chosen row.
+    ''' </summary>
+    Private Function SelectedScripKeys() As String()
+        Dim lobjActive As Form = ActiveMdiChild
+        If TypeOf lobjActive Is frmMultiLegMW_1 Then Return DirectCast(lobjActive, frmMultiLegMW_1).ctlMultiLegMW.GetCurrentKeys()
+        If TypeOf lobjActive Is IBaseForm Then
+            Dim lobjForm As IBaseForm = DirectCast(lobjActive, IBaseForm)
+            Dim lobjToken As Object = lobjForm.GetValue("TOKEN")
+            If lobjToken IsNot Nothing Then
+                Return {lobjToken & KEY_SEPERATOR_CHR & lobjForm.GetValue("EXCHANGEID") & KEY_SEPERATOR_CHR & lobjForm.GetValue("MARKETID")}
+            End If
+        End If
+        Return New String() {}
+    End Function
+
+    ''' <summary>
+    ''' Opens order entry for the scrips chosen in the active market watch, one order each, on the
+    ''' side given; with no scrip chosen, one empty order of the market given. Cash orders go to
+    ''' the cash order window, the others to the derivative one, or to the fast order panel when
+    ''' fast order entry is set.
+    ''' </summary>
+    Public Sub PlaceOrder(ByVal pstrBuySellIndicator As String, ByVal pstrMarketId As String, ByVal pobjEvent As KeyEventArgs,
+                          ByVal pblnIsDerivative As Boolean, ByVal pblnBestPrice As Boolean)
+        Dim lobjOrders As New ArrayList
+        For Each lstrKey As String In SelectedScripKeys()
+            Dim larrKey As String() = Regex.Split(If(lstrKey, String.Empty), "[^0-9A-Za-z]+")
+            If larrKey.Length >= 3 AndAlso IsNumeric(larrKey(0)) Then lobjOrders.Add(NewOrder(larrKey(1), larrKey(2), CLng(larrKey(0)), pstrBuySellIndicator, pblnBestPrice))
+        Next
+        If lobjOrders.Count = 0 Then lobjOrders.Add(NewOrder(String.Empty, pstrMarketId, 0, pstrBuySellIndicator, pblnBestPrice))
+
+        Dim lobjFirst As OrderEntry.OrderInfo = CType(lobjOrders(0), OrderEntry.OrderInfo)
+        If gblnFastOrderEntry AndAlso lobjOrders.Count = 1 AndAlso lobjFirst.MarketID <> MKT_DEBT_VALUE Then
+            If frmFOFE Is Nothing OrElse frmFOFE.IsDisposed Then
+                frmFOFE = New frmFastOrderEntryPanel
+                frmFOFE.InitializeBackOfficeIDControl()
+                AddHandler frmFOFE.OrderSent, AddressOf OrderSentShowBroadCastMsg
+                AddOwnedForm(frmFOFE)
+            End If
+            frmFOFE.SetFormDetails()
+            If TypeOf lobjFirst Is OrderEntry.CashOrderInfo Then
+                frmFOFE.PlaceOrder(DirectCast(lobjFirst, OrderEntry.CashOrderInfo))
+            Else
+                frmFOFE.PlaceOrder(DirectCast(lobjFirst, OrderEntry.DerivativesOrderInfo))
+            End If
+            frmFOFE.Show()
+            frmFOFE.Activate()
+            frmFOFE.setFocusOnControl()
+            Return
+        End If
+
+        If TypeOf lobjFirst Is OrderEntry.CashOrderInfo Then
+            If objfrmCashFloatingOrder Is Nothing OrElse objfrmCashFloatingOrder.IsDisposed Then
+                objfrmCashFloatingOrder = New frmFloatingOrder
+                AddOwnedForm(objfrmCashFloatingOrder)
+            End If
+            objfrmFloatingOrder = objfrmCashFloatingOrder
+        Else
+            If objfrmDerivativeFloatingOrder Is Nothing OrElse objfrmDerivativeFloatingOrder.IsDisposed Then
+                objfrmDerivativeFloatingOrder = New frmFloatingOrder
+                AddOwnedForm(objfrmDerivativeFloatingOrder)
+            End If
+            objfrmFloatingOrder = objfrmDerivativeFloatingOrder
+        End If
+        objfrmFloatingOrder.Addorder(lobjOrders)
+        objfrmFloatingOrder.Activate()
+        objfrmFloatingOrder.SetFocusToControl()
+    End Sub
+
+    ''' <summary>A new order of one scrip, with its security or contract loaded from the masters.</summary>
+    Private Shared Function NewOrder(ByVal pstrExchangeId As String, ByVal pstrMarketId As String, ByVal plngToken As Long,
+                                     ByVal pstrBuySellIndicator As String, ByVal pblnBestPrice As Boolean) As OrderEntry.OrderInfo
+        Dim lobjOrder As OrderEntry.OrderInfo
+        If pstrMarketId = CStr(MKT_EQUITY_VALUE) OrElse pstrMarketId = CStr(MKT_EGR_VALUE) Then
+            lobjOrder = New OrderEntry.CashOrderInfo
+        Else
+            lobjOrder = New OrderEntry.DerivativesOrderInfo
+        End If
+        lobjOrder.Mode = OrderEntry.OrderMode.Add
+        lobjOrder.Exchange = pstrExchangeId
+        lobjOrder.Market = pstrMarketId
+        lobjOrder.Token = plngToken
+        lobjOrder.BuySellIndicator = pstrBuySellIndicator
+        lobjOrder.IsBestPrice = pblnBestPrice
+        If plngToken > 0 Then
+            If TypeOf lobjOrder Is OrderEntry.CashOrderInfo Then
+                Dim lobjCash As OrderEntry.CashOrderInfo = DirectCast(lobjOrder, OrderEntry.CashOrderInfo)
+                lobjCash.SetScriptInfoDetails()
+                If lobjCash.SecurityInfo IsNot Nothing Then lobjCash.Symbol = lobjCash.SecurityInfo.Symbol : lobjCash.Series = lobjCash.SecurityInfo.Series
+            Else
+                Dim lobjDerivative As OrderEntry.DerivativesOrderInfo = DirectCast(lobjOrder, OrderEntry.DerivativesOrderInfo)
+                lobjDerivative.SetScriptInfoDetails()
+                If lobjDerivative.ContractInfo IsNot Nothing Then lobjDerivative.Symbol = lobjDerivative.ContractInfo.Symbol
+            End If
+        End If
+        Return lobjOrder
+    End Function
+
+    ''' <summary>
+    ''' The multi-leg order window of the side given (1 buy, 2 sell) for the legs of the scrip key,
+    ''' or of the order being changed.
+    ''' </summary>
+    Public Sub OpenMultiLegOrder(ByVal pintOrderType As Integer, ByVal pstrScripKey As String, ByVal pobjOrderInfo As OrderEntry.DerivativesOrderInfo)
+        If frmMultiLegOrderEntry Is Nothing OrElse frmMultiLegOrderEntry.IsDisposed Then
+            frmMultiLegOrderEntry = New frmMultilegOrderEntryPanel
+            AddHandler frmMultiLegOrderEntry.OrderSent, AddressOf OrderSentShowBroadCastMsg
+            AddOwnedForm(frmMultiLegOrderEntry)
+        End If
+        Dim lobjScrips As New ArrayList
+        If pobjOrderInfo IsNot Nothing Then
+            lobjScrips.Add(pobjOrderInfo)
+        ElseIf Not String.IsNullOrEmpty(pstrScripKey) Then
+            Dim larrKey As String() = Regex.Split(pstrScripKey, "[^0-9A-Za-z]+")
+            If larrKey.Length >= 3 AndAlso IsNumeric(larrKey(0)) Then
+                lobjScrips.Add(NewOrder(larrKey(1), larrKey(2), CLng(larrKey(0)), If(pintOrderType = 2, SELL, BUY), False))
+            End If
+        End If
+        If lobjScrips.Count > 0 Then frmMultiLegOrderEntry.SetDefaultScript(lobjScrips, Nothing, pintOrderType)
+        frmMultiLegOrderEntry.Show()
+        frmMultiLegOrderEntry.Activate()
+    End Sub
+
+    ''' <summary>The odd lot order window: a new odd lot order, or the change of the one given.</summary>
+    Public Sub mntOddLots_Clicked(ByVal pintMode As Integer, ByVal pobjCashOrderInfo As OrderEntry.CashOrderInfo)
+        Dim lobjOrder As OrderEntry.CashOrderInfo = pobjCashOrderInfo
+        If lobjOrder Is Nothing Then
+            lobjOrder = DirectCast(NewOrder(String.Empty, CStr(MKT_EQUITY_VALUE), 0, BUY, False), OrderEntry.CashOrderInfo)
+            lobjOrder.BookType = ORDER_TYPE_ODDLOT_VALUE
+        End If
+        lobjOrder.Mode = pintMode
+        If objfrmCashFloatingOrder Is Nothing OrElse objfrmCashFloatingOrder.IsDisposed Then
+            objfrmCashFloatingOrder = New frmFloatingOrder
+            AddOwnedForm(objfrmCashFloatingOrder)
+        End If
+        objfrmFloatingOrder = objfrmCashFloatingOrder
+        If pintMode = OrderEntry.CashOrderEntry.MODES.Edit Then
+            objfrmFloatingOrder.EditOrder(lobjOrder)
+        Else
+            objfrmFloatingOrder.Addorder(New ArrayList From {lobjOrder})
+        End If
+        objfrmFloatingOrder.Activate()
+        objfrmFloatingOrder.SetFocusToControl()
+    End Sub
+
+    Private Sub mntAdd6A7A_Click()
+        Open6A_7AForm()
+    End Sub
+
+    ''' <summary>The depth of one scrip in the market by price window, which subscribes to it.</summary>
+    Public Sub ShowMarketByPrice(ByVal pstrExchangeId As String, ByVal pstrMarketId As String, ByVal pstrToken As String)
+        If gfrmMarketByPrice Is Nothing OrElse gfrmMarketByPrice.IsDisposed Then
+            gfrmMarketByPrice = New frmMarketByPrice()
+            gfrmMarketByPrice.Owner = Me
+        ElseIf gfrmMarketByPrice.Visible AndAlso gfrmMarketByPrice.TokenString.Length > 0 Then
+            SendMessagesOverSocket(gfrmMarketByPrice.GetMessageString(False, String.Empty))
+        End If
+        gfrmMarketByPrice.ShowScrip(pstrExchangeId, pstrMarketId, pstrToken)
+        gfrmMarketByPrice.Show()
+        gfrmMarketByPrice.Activate()
+        SendMessagesOverSocket(gfrmMarketByPrice.GetMessageString(True, String.Empty))
+    End Sub
+
+#End Region
+
+#Region "Auctions and exercise"
+
+    ''' <summary>The auctions of one exchange, listed to enter or change auction orders.</summary>
+    Private Sub OpenAuctions(ByVal pintExchangeId As Integer)
+        Dim lfrmAuctions As New frmListBSEEGRAuction()
+        lfrmAuctions.ExchangeId = pintExchangeId
+        lfrmAuctions.Owner = Me
+        lfrmAuctions.Show()
+    End Sub
+
+    Private Sub ZALVITROOrderMatching_Click()
+        OpenAuctions(EX_ZALVITRO_VALUE)
+    End Sub
+
+    Private Sub NSEOrderMatching_Click()
+        OpenAuctions(EX_NSE_VALUE)
+    End Sub
+
+    Private Sub EGROrderMatching_Click()
+        OpenAuctions(EX_ZALVITRO_VALUE)
+    End Sub
+
+    ''' <summary>An exercise of the options contract chosen in the active market watch.</summary>
+    Private Sub Exercisemenuitem_Click()
+        Dim lfrmExercise As New frmExercise()
+        lfrmExercise.Owner = Me
+        lfrmExercise.Show()
+    End Sub
+
+    ''' <summary>The exercises entered today.</summary>
+    Private Sub ListExercisemenuitem_Click()
+        OpenExercise(Nothing)
+    End Sub
+
+#End Region
+
+End Class

@@ -1,9 +1,10 @@
 Imports Constants
 Imports Infrastructure
 Imports OrderEntry
+Imports Utilities.ScreensConstants
 
 Partial Public Class frmFastOrderEntryPanel
-    Inherits System.Windows.Forms.Form
+    Inherits GUI.cmpForm
 
     Private ContractInfo_Renamed As DerivativesOrderInfo
     Private marketId As Integer

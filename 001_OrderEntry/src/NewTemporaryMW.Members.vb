@@ -1,0 +1,19 @@
+''' <summary>
+''' Members that the files of NewTemporaryMW use and no file declares.
+''' </summary>
+Partial Class NewTemporaryMW
+
+    ''' <summary>The main window, whose members are bound when called.</summary>
+    Friend ReadOnly Property MDIMain As Object
+        Get
+            Return gfrmMDIMain
+        End Get
+    End Property
+
+    Friend Const MyOwnerName As String = "MyOwnerName"
+
+    Friend NotInheritable Class MyUser
+        Public Const UserId As String = "UserId"
+    End Class
+
+End Class

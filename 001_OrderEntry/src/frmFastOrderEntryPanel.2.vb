@@ -1,8 +1,9 @@
+Imports 큕
 Imports Infrastructure
 Imports OrderEntry
 
 Partial Public Class frmFastOrderEntryPanel
-    Inherits System.Windows.Forms.Form
+    Inherits GUI.cmpForm
 
     Private objCashOrderInfo As CashOrderInfo
     Private mlngClientID As Long = 1

@@ -4,7 +4,7 @@ Imports Infrastructure
 Imports OrderEntry
 
 Partial Public Class frmFastOrderEntryPanel
-    Inherits System.Windows.Forms.Form
+    Inherits GUI.cmpForm
 
 
     Private mCashOrderInfo As CashOrderInfo
@@ -144,6 +144,5 @@ Partial Public Class frmFastOrderEntryPanel
         End Try
     End Sub
 
-    Private Declare Function SetFocus Lib "user32" (ByVal hWnd As IntPtr) As IntPtr
 
 End Class

@@ -1,9 +1,10 @@
 Imports Constants
 Imports Infrastructure
 Imports OrderEntry
+Imports Utilities.ScreensConstants
 
 Partial Public Class frmFastOrderEntryPanel
-    Inherits System.Windows.Forms.Form
+    Inherits GUI.cmpForm
 
     Private ContractInfo_Renamed As DerivativesOrderInfo
     Private marketId As Integer
@@ -11,7 +12,6 @@ Partial Public Class frmFastOrderEntryPanel
     Private parameters As String()
     Private OrderCashResponseCallbackHTTP As HTTPRequestHelper.HTTPHelper.ResponseReturned
 
-    Private Declare Function SetFocus Lib "user32" (ByVal hWnd As IntPtr) As IntPtr
 
     ''' <summary>
     ''' Submits the order. The socket is tried first and HTTP or the plain request path is the

@@ -13,6 +13,7 @@ Imports CommonDialog
 Imports Finisar.SQLite
 
 Imports System.Timers
+Imports ContractSelector.SearchConstants
 
 
 Partial Public Class frmMultiLegMW
@@ -48,7 +49,6 @@ Partial Public Class frmMultiLegMW
     Private Shared mTimerRefreshData As System.Timers.Timer
     Private Shared mTimerScrollToTop As System.Timers.Timer
 
-    Public Property NoOfLegs As Integer
 
 #End Region
 

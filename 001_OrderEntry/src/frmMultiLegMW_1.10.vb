@@ -15,6 +15,8 @@ Imports Finisar.SQLite
 Imports System.Speech.Synthesis
 Imports UserConfiguration
 Imports Infrastructure
+Imports Constants.General
+Imports ContractSelector.SearchConstants
 
 Partial Public Class frmMultiLegMW_1
     Inherits GUI.cmpForm
@@ -31,7 +33,6 @@ Partial Public Class frmMultiLegMW_1
     Private mMw As TemporaryMW
     Private SearchScriptsArgs As Search.SearchEventArgs
     Private SearchScrips As ScriptCollection
-    Public Shared Property SHOW_HEADER As Boolean
 #End Region
 
     Private Function Paint(Optional ByVal e As Boolean = False) As Boolean

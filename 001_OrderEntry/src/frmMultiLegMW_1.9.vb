@@ -9,6 +9,8 @@ Imports UserConfiguration.clsConfig
 Imports UserConfiguration
 Imports CommonDialog
 Imports Infrastructure.Utilities
+Imports Constants.General
+Imports Constants.MessageIdentifiers
 
 Partial Public Class frmMultiLegMW_1
     Inherits GUI.cmpForm
@@ -33,7 +35,6 @@ Partial Public Class frmMultiLegMW_1
     Private mobjMarketWatchController As ZALRORO.LocalMarketWatch.MarketWatchController
     Private marketWatchTokensList As ZALRORO.LocalMarketWatch.MarketWatchTokensCollection
 
-    Public Property MarketWatchId As Long
 
     'TFS 3199 - code to handle AddScript in OptionChain view for each sibling to rebind scripts - cross MarketWatch handling
 

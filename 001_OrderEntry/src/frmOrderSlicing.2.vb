@@ -1,6 +1,7 @@
 Option Explicit On
 
 Imports CommonDialog
+Imports Constants.General
 
 Partial Public Class frmOrderSlicing
     Inherits GUI.cmpForm
@@ -40,7 +41,6 @@ Partial Public Class frmOrderSlicing
     Private blnPreferencesSaved As Boolean
     Private intOrderEntryState As Integer
 
-    Private Declare Function SetFocus Lib "user32" (ByVal hwnd As IntPtr) As IntPtr
 
     ''' <summary>
     ''' Saves every slice in list order and stops at the first failure. Slices saved before the

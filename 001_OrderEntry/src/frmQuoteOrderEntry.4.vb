@@ -5,6 +5,8 @@ Imports ZALRORO
 Imports GUI
 Imports System.ComponentModel
 Imports Infrastructure
+Imports Constants.General
+Imports Constants.ScreenFieldBean
 
 #End Region
 
@@ -33,7 +35,6 @@ Partial Public Class frmQuoteOrderEntry : Inherits cmpForm
     Private mobjStrategyDetails As ZALRORO.StrategyDetails
     Private mintCurrentStep As Int32
 
-    Private Declare Function SetFocus Lib "user32" (ByVal hWnd As IntPtr) As IntPtr
 #End Region
 
 #Region " Events + Delegates "

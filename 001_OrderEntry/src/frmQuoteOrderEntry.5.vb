@@ -8,6 +8,7 @@ Imports System.Security.Permissions
 Imports System.Windows.Forms.UserControl
 Imports ContractSelector
 Imports SearchControl
+Imports Utilities.UtilitiesHelper
 
 Partial Public Class frmQuoteOrderEntry
     Inherits cmpForm
@@ -21,7 +22,6 @@ Partial Public Class frmQuoteOrderEntry
     Dim mintExchangeId As Integer
     Dim mintMarketId As Integer
     Dim mstrInstrumentName As String
-    Dim mstrStrikePrice As String
     Dim mlngToken As Long
     ''' <summary>
     ''' Holds the buy entry at index 0 and the sell entry at index 1.

@@ -6,6 +6,7 @@ Imports ZALRORO
 Imports Utilities
 Imports Infrastructure
 Imports CommonDialog
+Imports Constants.General
 
 #End Region
 
@@ -52,7 +53,6 @@ Partial Public Class frmQuoteOrderEntry
 
 #Region "SetFocus WinAPI"
 
-    Private Declare Function SetFocus Lib "user32" (ByVal p0 As IntPtr) As IntPtr
 
 #End Region
 

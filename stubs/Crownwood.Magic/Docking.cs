@@ -36,6 +36,11 @@ namespace Crownwood.Magic.Docking
     public class DockingManager
     {
         public DockingManager(ContainerControl container) { Container = container; }
+        public DockingManager(ContainerControl container, Common.VisualStyle style) : this(container) { }
+        /// <summary>Before a content is hidden, and before the docking context menu opens; the stand-in does neither.</summary>
+        public event System.Action<Content, System.ComponentModel.CancelEventArgs> ContentHiding;
+        public event System.Action<Menus.PopupMenu, System.ComponentModel.CancelEventArgs> ContextMenu;
+        public bool AutoResize { get; set; }
         public ContainerControl Container { get; private set; }
         /// <summary>The control that fills what the docked contents leave free.</summary>
         public Control InnerControl { get; set; }
@@ -74,4 +79,15 @@ namespace Crownwood.Magic.Docking
         public void ShowAllContents() { foreach (Content content in Contents) if (content.Control != null) content.Control.Visible = true; }
         public void HideAllContents() { foreach (Content content in Contents) if (content.Control != null) content.Control.Visible = false; }
     }
+}
+
+namespace Crownwood.Magic.Common
+{
+    public enum VisualStyle { IDE, Plain }
+}
+
+namespace Crownwood.Magic.Menus
+{
+    /// <summary>The docking context menu, which the stand-in does not show.</summary>
+    public class PopupMenu { }
 }

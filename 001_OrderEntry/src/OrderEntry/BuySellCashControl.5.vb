@@ -6,6 +6,7 @@ Imports Utilities
 Imports System.Runtime.InteropServices
 Imports System.Configuration
 Imports System.ComponentModel
+Imports Constants.General
 
 
 #End Region
@@ -31,7 +32,6 @@ Namespace OrderEntry
 
 #Region " Class functions"
 
-        Private Declare Function SetFocus Lib "user32" (ByVal p0 As IntPtr) As IntPtr
 
         Private Sub ResetControls()
             m_booComboChangeEventDisabled = False

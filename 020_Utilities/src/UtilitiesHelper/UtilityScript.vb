@@ -252,10 +252,10 @@ Namespace UtilitiesHelper
             Return GetScript(pintExchangeId, plngToken, pintMarketId)
         End Function
 
-        ''' <summary>True when a script with these parts exists.</summary>
+        ''' <summary>True when a script with these parts exists. Some callers pass one more, empty, argument.</summary>
         Public Function ValidateScript(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrInstrumentName As String, _
                                        ByVal pstrExpiryDate As String, ByVal pstrStrikePrice As String, ByVal pstrOptionType As String, _
-                                       ByVal pstrSymbol As String, Optional ByVal pstrSeries As String = "") As Boolean
+                                       ByVal pstrSymbol As String, Optional ByVal pstrSeries As String = "", Optional ByVal pobjUnused As Object = Nothing) As Boolean
             Return GetScript(pintExchangeId, pintMarketId, pstrSymbol, pstrInstrumentName, pstrExpiryDate, pstrStrikePrice, pstrOptionType, pstrSeries) IsNot Nothing
         End Function
 
@@ -292,6 +292,57 @@ Namespace UtilitiesHelper
             If lobjFields Is Nothing Then Return New String() {}
             Return Distinct(CInt(Val(pstrExchangeId)), CInt(Val(pstrMarketId)), lobjFields.ExpiryDate, lobjFields.ExpiryDate)
         End Function
+
+        ''' <summary>
+        ''' The shown expiry dates of the instruments whose names begin with a segment's code (FUT,
+        ''' OPT...), for one symbol or, with an empty symbol, all; earliest first per instrument.
+        ''' </summary>
+        Public Function GetExpiryDatesSegWise(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrSymbol As String, _
+                                              ByVal pstrSegment As String, Optional ByVal pblnFirst As Boolean = False, _
+                                              Optional ByVal pblnSecond As Boolean = False) As String()
+            Dim lobjDates As New List(Of String)
+            For Each lstrInstrument As String In FetchInstrumentNames(pintExchangeId, pintMarketId)
+                If lstrInstrument.StartsWith(If(pstrSegment, ""), StringComparison.OrdinalIgnoreCase) Then
+                    lobjDates.AddRange(GetExpiryDates(pintExchangeId, pintMarketId, pstrSymbol, lstrInstrument, pblnFirst, pblnSecond))
+                End If
+            Next
+            Return lobjDates.Distinct.ToArray
+        End Function
+
+        ''' <summary>Empties the contract parts of a contract selector control (reached late-bound).</summary>
+        Public Sub SetContractControlDefault(ByRef pobjContractSelector As Object)
+            pobjContractSelector.InstrumentName = ""
+            pobjContractSelector.Symbol = ""
+            pobjContractSelector.ExpiryDate = ""
+            pobjContractSelector.DisplayStrikePrice = ""
+            pobjContractSelector.OptionType = ""
+        End Sub
+
+        ''' <summary>The exchange, market and segment ids of the combos, as UtilityEMS reads them.</summary>
+        Public Function GetExchangeId(ByRef pcboExchange As ComboBox) As String
+            Return UtilityEMS.GetInstance.GetExchangeId(pcboExchange)
+        End Function
+
+        Public Function GetMarketId(ByRef pcboMarket As ComboBox) As String
+            Return UtilityEMS.GetInstance.GetMarketId(pcboMarket)
+        End Function
+
+        Public Function GetSegmentId(ByRef pcboSegment As ComboBox) As String
+            Return UtilityEMS.GetInstance.GetSegmentId(pcboSegment)
+        End Function
+
+        ''' <summary>Selects the combo item of a stored exchange, market or segment id, as UtilityEMS does.</summary>
+        Public Sub SetExchangeId(ByRef pcboExchange As ComboBox, ByVal pstrValue As String)
+            UtilityEMS.GetInstance.SetExchangeId(pcboExchange, pstrValue)
+        End Sub
+
+        Public Sub SetMarketId(ByRef pcboMarket As ComboBox, ByVal pstrValue As String)
+            UtilityEMS.GetInstance.SetMarketId(pcboMarket, pstrValue)
+        End Sub
+
+        Public Sub SetSegmentId(ByRef pcboSegment As ComboBox, ByVal pstrValue As String)
+            UtilityEMS.GetInstance.SetSegmentId(pcboSegment, pstrValue)
+        End Sub
 
         ''' <summary>The shown expiry dates of one symbol and instrument, earliest first.</summary>
         Public Function GetExpiryDates(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrSymbol As String, _
@@ -336,6 +387,28 @@ Namespace UtilitiesHelper
 
 #End Region
 
+
+        ''' <summary>
+        ''' The indices of the login reply by name and by label; gobjIndicesById holds them by id.
+        ''' </summary>
+        Public gobjIndicesByName As Hashtable
+        Public gobjIndicesByLabel As Hashtable
+
+        ''' <summary>
+        ''' The highest sequence id of an exchange and market's contracts in the masters database,
+        ''' 0 when it holds none; the login sends it so the server knows which contracts are new.
+        ''' </summary>
+        Public Function GetMaxSeqIdForScript(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer) As Long
+            Dim lobjFields As MyContractFieldName = Fields(pintExchangeId, pintMarketId)
+            If lobjFields Is Nothing OrElse Column(lobjFields.SequenceId) Is Nothing Then Return 0
+            Try
+                Dim lobjTable As DataTable = Query("SELECT MAX(" & Column(lobjFields.SequenceId) & ")", lobjFields, Nothing)
+                If lobjTable.Rows.Count > 0 AndAlso Not IsDBNull(lobjTable.Rows(0)(0)) Then Return CLng(lobjTable.Rows(0)(0))
+            Catch ex As Exception
+                Logger.WriteLog("UtilityScript.GetMaxSeqIdForScript: " & ex.Message)
+            End Try
+            Return 0
+        End Function
 #Region "The search screens"
 
         ''' <summary>The expiry-date tables of the contract searches, one per exchange, market and instrument (the program fills it).</summary>
@@ -419,8 +492,11 @@ Namespace UtilitiesHelper
             Return Distinct(pintExchangeId, pintMarketId, lobjFields.Name, lobjFields.Name, lobjFields.Symbol, NullIfEmpty(pstrSymbol))
         End Function
 
-        Public Function GetScriptRepoSymbols(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrOption As String) As String()
-            Return GetScriptSymbols(pintExchangeId, pintMarketId)
+        ''' <summary>The symbols of the repo contracts of one security type; an empty type takes all.</summary>
+        Public Function GetScriptRepoSymbols(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrSecurityType As String) As String()
+            Dim lobjFields As MyContractFieldName = Fields(pintExchangeId, pintMarketId)
+            If lobjFields Is Nothing Then Return New String() {}
+            Return Distinct(pintExchangeId, pintMarketId, lobjFields.Symbol, lobjFields.Symbol, REPO_SECURITY_TYPE, NullIfEmpty(pstrSecurityType))
         End Function
 
         Public Function GetScriptRepoSettlementTypes(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrOption As String) As String()
@@ -442,6 +518,69 @@ Namespace UtilitiesHelper
         Public Function GetScriptRepoExpiryDates(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer) As String()
             Return FetchScriptExpiryDates(CStr(pintExchangeId), CStr(pintMarketId))
         End Function
+
+#Region "Repo look-ups"
+
+
+        ' The repo columns of the contract table, by the names of the repo contract's fields.
+        Private Const REPO_SECURITY_TYPE As String = "SecurityType"
+        Private Const REPO_SETTLEMENT_TYPE As String = "SettlementType"
+        Private Const REPO_TRANSFERABLE As String = "Transferable"
+        Private Const REPO_TENURE As String = "RepoTenure"
+
+        ''' <summary>The security types of the repo contracts of an exchange and market.</summary>
+        Public Function GetDistinctRepoSecurityType(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer) As String()
+            Return Distinct(pintExchangeId, pintMarketId, REPO_SECURITY_TYPE, REPO_SECURITY_TYPE)
+        End Function
+
+
+        ''' <summary>The settlement types of a repo security type and symbol.</summary>
+        Public Function GetRepoSettlementType(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrSecurityType As String, _
+                                              ByVal pstrSymbol As String) As String()
+            Return RepoValues(pintExchangeId, pintMarketId, REPO_SETTLEMENT_TYPE, pstrSecurityType, pstrSymbol)
+        End Function
+
+        ''' <summary>Whether the repos of a security type, symbol and settlement type are transferable.</summary>
+        Public Function GetRepoTransferable(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrSecurityType As String, _
+                                            ByVal pstrSymbol As String, ByVal pstrSettlementType As String) As String()
+            Return RepoValues(pintExchangeId, pintMarketId, REPO_TRANSFERABLE, pstrSecurityType, pstrSymbol, pstrSettlementType)
+        End Function
+
+        ''' <summary>The tenures of the repos chosen so far.</summary>
+        Public Function GetRepoTenure(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrSecurityType As String, _
+                                      ByVal pstrSymbol As String, ByVal pstrSettlementType As String, ByVal pstrTransferable As String) As String()
+            Return RepoValues(pintExchangeId, pintMarketId, REPO_TENURE, pstrSecurityType, pstrSymbol, pstrSettlementType, pstrTransferable)
+        End Function
+
+        ''' <summary>The shown maturity (expiry) dates of the repos chosen so far, earliest first.</summary>
+        Public Function GetRepoExpiryDates(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrSecurityType As String, _
+                                           ByVal pstrSymbol As String, ByVal pstrSettlementType As String, ByVal pstrTransferable As String, _
+                                           ByVal pstrTenure As String) As String()
+            Return RepoValues(pintExchangeId, pintMarketId, Nothing, pstrSecurityType, pstrSymbol, pstrSettlementType, pstrTransferable, pstrTenure)
+        End Function
+
+        ''' <summary>
+        ''' The distinct values of one repo column (Nothing: the shown expiry date) among the
+        ''' contracts of the given security type, symbol, settlement type, transferability and
+        ''' tenure, as many of them as are given.
+        ''' </summary>
+        Private Function RepoValues(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrColumn As String, _
+                                    ByVal ParamArray pstrChosen() As String) As String()
+            Dim lobjFields As MyContractFieldName = Fields(pintExchangeId, pintMarketId)
+            If lobjFields Is Nothing Then Return New String() {}
+            Dim lstrColumns() As String = {REPO_SECURITY_TYPE, lobjFields.Symbol, REPO_SETTLEMENT_TYPE, REPO_TRANSFERABLE, REPO_TENURE}
+            Dim lobjConditions As New List(Of Object)
+            For lintIndex As Integer = 0 To pstrChosen.Length - 1
+                lobjConditions.Add(lstrColumns(lintIndex))
+                lobjConditions.Add(NullIfEmpty(pstrChosen(lintIndex)))
+            Next
+            If pstrColumn Is Nothing Then
+                Return Distinct(pintExchangeId, pintMarketId, lobjFields.DisplayExpiryDate, lobjFields.ExpiryDate, lobjConditions.ToArray)
+            End If
+            Return Distinct(pintExchangeId, pintMarketId, pstrColumn, pstrColumn, lobjConditions.ToArray)
+        End Function
+
+#End Region
 
 #End Region
 

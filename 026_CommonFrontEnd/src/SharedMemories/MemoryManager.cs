@@ -26,6 +26,8 @@ using MultiLegMW;
 
 namespace CommonFrontEnd.SharedMemories
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using InstituteDataProcessor = MarketWatch.Shared.SessionData;
     public static partial class MemoryManager
     {
         //Memory To store NetPosition for All Scrips Sending Terminal from broker
@@ -155,6 +157,12 @@ namespace CommonFrontEnd.SharedMemories
         /// against this before any body bytes are copied.
         /// </summary>
         private const int MaxBufferSize = 131072;
+
+        // The reply being reassembled across reads (ProcessRecdBuffer): its bytes, how many have
+        // arrived, and how many are still owed.
+        private static byte[] 싗쌂 = new byte[MaxBufferSize];
+        private static int 싗싞;
+        private static int 싗쌎;
 
         private static BowProcessor bowProcessor;
 

@@ -1,0 +1,88 @@
+''' <summary>
+''' Members that the files of frmNewMW use and no file declares.
+''' </summary>
+Partial Class frmNewMW
+
+    Friend Const AddRowToMW As String = "AddRowToMW"
+
+    Friend Function checkForMaxScrips() As Boolean
+        Return Nothing
+    End Function
+
+    Friend Function ConvertKeyFormat(Optional ByVal p1 As Object = Nothing) As Object
+        Return Nothing
+    End Function
+
+    Friend Sub DataGrid_MouseDoubleClick(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Friend Sub DataGrid_SelectionChanged(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Friend DataGridHelper As Object
+
+    Friend NotInheritable Class DataTypes
+        Public Const ArrayList As String = "ArrayList"
+        Public Const DateTime As String = "DateTime"
+        Public Const [Decimal] As String = "Decimal"
+        Public Const [Integer] As String = "Integer"
+    End Class
+
+    Friend DBRowState As New ArrayList
+
+    Friend Sub DeleteScrip()
+    End Sub
+
+    Friend Sub FillMarketWatch(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Function getCurrentKeys() As Object
+        Return Nothing
+    End Function
+
+    Friend Function GetSelectedKeys() As Object
+        Return Nothing
+    End Function
+
+    Friend IsTemporaryMarketWatch As Boolean
+
+    Friend Const MarketWatchId As String = "MarketWatchId"
+
+    Friend MarketWatchVM As Object
+
+    Friend Sub ObjectIniaitlized(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Friend Sub OpenAutoOrderExcel()
+    End Sub
+
+    Friend Sub OpenChartWindow(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Sub OpenMWInExcelAPI(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Sub SaveScreenSettings(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
+    End Sub
+
+    Friend Sub SaveSymbolSettings(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Sub ScriptSearch(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
+    End Sub
+
+    Friend Sub SendOpenBroadcastMsg()
+    End Sub
+
+    Friend Sub SetMessage(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend Sub SetTextForToolStripMenuItems(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
+    End Sub
+
+    Friend Sub Shiftwindows(Optional ByVal p1 As Object = Nothing)
+    End Sub
+
+    Friend SHOW_HEADER As Object
+
+End Class

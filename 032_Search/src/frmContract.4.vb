@@ -84,7 +84,7 @@ Partial Public Class frmContract
         'Clear all the detail fields
         Dim controlCollection As Control.ControlCollection
         controlCollection = Me.tpDetails.Controls
-        ClearControlValues(controlCollection, False)
+        Common.ClearAllControls(controlCollection, False)
 
         controlCollection = Me.Controls
         ' The special key handling is mapped to every control on the form, not only the detail
@@ -96,7 +96,7 @@ Partial Public Class frmContract
     Private Sub ClearDetails()
 
         Dim controlCollection As Control.ControlCollection = Me.tpDetails.Controls
-        ClearControls(controlCollection)
+        Common.ClearControls(controlCollection)
 
     End Sub
 
@@ -177,7 +177,7 @@ Partial Public Class frmContract
                     strStrikePrice = pobjRecords.getFieldByName(intRow, Constants.NSEContractBean.f_StrikePrice)
                     strOptionType = pobjRecords.getFieldByName(intRow, Constants.NSEContractBean.f_OptionType)
                     ' The argument order matches the column order built in SetListColumns.
-                    lvwContracts.Items.Add(New ContractListItem(strId, strSymbol, strInstrumentType, strExpiryDate, strStrikePrice, strOptionType, strToken))
+                    lvwContracts.Items.Add(New Common.ContractListViewItem(strId, strSymbol, strInstrumentType, strExpiryDate, strStrikePrice, strOptionType, strToken))
                 Next
             End If
             lvwContracts.ResumeLayout()
@@ -243,7 +243,7 @@ Partial Public Class frmContract
 
 
     'Search contracts
-    Private Sub cmdBtnSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdBtnSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBtnSearch.Click
 
         ' Each array has 8 slots (bounds 0 to 7); only indexes 0 to 4 are filled below.
         Dim params(7), values(7), strSymbols, strError As String
@@ -322,7 +322,7 @@ Partial Public Class frmContract
     End Sub
 
     'Select contract from the search result
-    Private Sub btnSelect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnSelect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelect.Click
 
         Try
             If lvwContracts.SelectedItems.Count = 0 Then
@@ -331,15 +331,15 @@ Partial Public Class frmContract
             End If
             If lvwContracts.SelectedItems.Count > 0 Then
                 tpDetails.Enabled = True
-                Dim selectedItem As ContractListItem = CType(lvwContracts.SelectedItems(0), ContractListItem)
+                Dim selectedItem As Common.ContractListViewItem = CType(lvwContracts.SelectedItems(0), Common.ContractListViewItem)
                 ' mlngToken receives the contract Id from the hidden first column, not the Token
                 ' column. The Id property reads and writes this same value.
-                mlngToken = CLng(selectedItem.Id)
+                mlngToken = CLng(selectedItem.ItemCode)
                 If FetchContractDetails() Then
                     Dim detailControls As Control.ControlCollection = tpDetails.Controls
                     ' The detail fields are filled from the fetched record, using its column-name
                     ' row and its first data row.
-                    FillControlValues(detailControls, Constants.General.ROW_DATA_START, Constants.General.ROW_COLUMN_NAME, mobjRecHelper, Me)
+                    Common.LoadControlValues(detailControls, Constants.General.ROW_DATA_START, Constants.General.ROW_COLUMN_NAME, mobjRecHelper, Me)
                 End If
             End If
         Catch ex As Exception
@@ -355,7 +355,7 @@ Partial Public Class frmContract
         ClearDetails()
     End Sub
 
-    Private Sub lvwContracts_ColumnClick(ByVal sender As Object, ByVal e As ColumnClickEventArgs)
+    Private Sub lvwContracts_ColumnClick(ByVal sender As Object, ByVal e As ColumnClickEventArgs) Handles lvwContracts.ColumnClick
 
         Dim sorter As New SortClass
         Try
@@ -383,11 +383,11 @@ Partial Public Class frmContract
         If e.KeyCode = Keys.Escape Then Me.Close()
     End Sub
 
-    Private Sub lvwContracts_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub lvwContracts_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvwContracts.DoubleClick
         btnSelect.PerformClick()
     End Sub
 
-    Private Sub lvwContracts_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+    Private Sub lvwContracts_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles lvwContracts.KeyDown
         If e.KeyCode = Keys.Enter OrElse e.KeyCode = Keys.Return Then btnSelect.PerformClick()
     End Sub
 
@@ -413,9 +413,9 @@ Partial Public Class frmContract
 
         Dim controlCollection As Control.ControlCollection
         controlCollection = Me.tpDetails.Controls
-        ClearControlValues(controlCollection, False)
+        Common.ClearAllControls(controlCollection, False)
 
-        SetLayout(Me, pnlSearch, Constants.SearchConstants.CONTRACT_SEARCH_PANEL, 3, pnlResult, dockmanger)
+        Common.AddDockingContent(Me, pnlSearch, Constants.SearchConstants.CONTRACT_SEARCH_PANEL, 3, pnlResult, dockmanger)
 
     End Sub
 

@@ -14,11 +14,10 @@ Partial Friend Class l
 	''' </summary>
 	Friend Shared StringData() As Byte
 	''' <summary>
-	''' One slot per accessor, indexed 0 to 404, so the array needs at least 405 elements. A slot
-	''' holds Nothing until its entry is first decoded. Both arrays must be assigned before any
-	''' accessor runs, because indexing a Nothing array throws NullReferenceException.
+	''' One slot per accessor, indexed 0 to 404. The table's bytes are not in the source, so each
+	''' slot holds a placeholder made from its index ("l0" to "l404") and no entry is decoded.
 	''' </summary>
-	Friend Shared StringCache() As String
+	Friend Shared StringCache() As String = Enumerable.Range(0, 405).Select(Function(i) "l" & i).ToArray()
 
 	''' <summary>
 	''' Decodes one entry and stores it in its cache slot. Offset and count are measured in bytes,

@@ -18,3 +18,13 @@ namespace Constants
         public const string EXC_SEARCH = "Contract search: ";
     }
 }
+
+namespace Constants
+{
+    /// <summary>The requests of the NSE currency contract screen: its contract list and a contract's details.</summary>
+    public static class SchemaTypeConstants
+    {
+        public const string STYPECONTRACTLIST_NSE_CUR = "STYPECONTRACTLIST_NSE_CUR";
+        public const string STYPECONTRACTDTLS_NSE_CUR = "STYPECONTRACTDTLS_NSE_CUR";
+    }
+}

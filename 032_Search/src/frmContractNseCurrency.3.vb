@@ -7,6 +7,7 @@ Imports Utilities
 Imports Constants
 Imports CommonDialog
 Imports Infrastructure
+Imports Common
 Partial Public Class frmContractNseCurrency
     Inherits cmpForm
 
@@ -34,8 +35,8 @@ Partial Public Class frmContractNseCurrency
         _objUtilityScript = UtilitiesHelper.UtilityScript.GetInstance
         Me.NCCExpiryDateControl.ExpiryDates = _objUtilityScript.FetchScriptExpiryDates(Constants.General.EX_NSE_VALUE, Constants.General.MKT_CURRENCY_VALUE)
         Me.NCCSymbolChoice.Choices = _objUtilityScript.GetScriptSymbols(CInt(Constants.General.EX_NSE_VALUE), CInt(Constants.General.MKT_DERIVATIVE_VALUE), strEmpty, strEmpty, False, False, strEmpty, strEmpty)
-        MapSpecialKeyPressEvent(NCCDetailsTab.Controls, False)
-        SetupDockingPanels(Me, Me.LeftOptionPanel, "", 3, Me.NCCSearchPanel, Me.dockmanger)
+        ClearAllControls(NCCDetailsTab.Controls, False)
+        AddDockingContent(Me, Me.LeftOptionPanel, "", 3, Me.NCCSearchPanel, Me.dockmanger)
     End Sub
 
     Public Property Id As Long
@@ -68,15 +69,15 @@ Partial Public Class frmContractNseCurrency
         Me.NCCImpactCostTextBox.Tag = Constants.General.NUMERIC_TAG
         Me.NCCGoButton.Enabled = False
 
-        MapSpecialKeyPressEvent(NCCDetailsTab.Controls, False)
+        ClearAllControls(NCCDetailsTab.Controls, False)
         UtilityKeyEvents.MapSpecialKeyPressEvent(Me.Controls)
     End Sub
 
     Private Sub ReSetproperties()
-        MapSpecialKeyPressEvent(NCCDetailsTab.Controls)
+        ClearAllControls(NCCDetailsTab.Controls)
     End Sub
     Public Sub ResetSearchPanel()
-        MapSpecialKeyPressEvent(NCCDetailsTab.Controls)
+        ClearAllControls(NCCDetailsTab.Controls)
         Me.NCCSymbolChoice.Text = strEmpty
         Me.NCCSymbolChoice.Choices = _objUtilityScript.GetScriptSymbols(CInt(Constants.General.EX_NSE_VALUE), CInt(Constants.General.MKT_DERIVATIVE_VALUE), strEmpty, strEmpty, False, False, strEmpty, strEmpty)
         Me.NCCInstrumentName.Text = strEmpty
@@ -84,7 +85,7 @@ Partial Public Class frmContractNseCurrency
         Me.NCCScriptToken.Text = strEmpty
         Me.NCCExpiryDateControl.Text = strEmpty
 
-        Me.dockmanger.ShowAllContents()
+        CType(Me.dockmanger, Crownwood.Magic.Docking.DockingManager).ShowAllContents()
     End Sub
     Private Function FillDetailsTabWithContractInfo() As Boolean
 
@@ -163,7 +164,7 @@ Partial Public Class frmContractNseCurrency
                     strstrike_price = ByValResults.getFieldByName(recCounter, Constants.NSEContractBean.f_StrikePrice)
                     strOptionType = ByValResults.getFieldByName(recCounter, Constants.NSEContractBean.f_OptionType)
 
-                    lstContract.Items.Add(New NCCContractListItem(strId, symbol, InstrumentName, expiry, strstrike_price,
+                    lstContract.Items.Add(New ContractListViewItem(strId, symbol, InstrumentName, expiry, strstrike_price,
                                                                   strOptionType, strToken))
                 Next
             End If
@@ -175,7 +176,7 @@ Partial Public Class frmContractNseCurrency
         End Try
     End Sub
 
-    Private Sub NCCGoButtonClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub NCCGoButtonClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NCCGoButton.Click
         Try
             If lstContract.SelectedItems.Count < 0 Then
                 MyMessage.Show(SearchConstants.ERRORSTR8, strEmpty, Me.Text,
@@ -183,14 +184,14 @@ Partial Public Class frmContractNseCurrency
                 Return
             ElseIf lstContract.SelectedItems.Count > 0 Then
                 NCCDetailsTab.Enabled = True
-                Dim objNccList As NCCContractListItem = CType(lstContract.SelectedItems(0),
-                                                              NCCContractListItem)
+                Dim objNccList As ContractListViewItem = CType(lstContract.SelectedItems(0),
+                                                              ContractListViewItem)
                 ' The id comes from the hidden first column of the selected row, not from the
                 ' token.
-                Me.mlngId = CLng(objNccList.ID)
+                Me.mlngId = CLng(objNccList.ItemCode)
                 If Me.FillDetailsTabWithContractInfo() Then
 
-                    FillPresentationFromRecHelper(NCCDetailsTab.Controls, Constants.General.ROW_DATA_START, Constants.General.ROW_COLUMN_NAME, Me.mobjRecordHelper, Me)
+                    LoadControlValues(NCCDetailsTab.Controls, Constants.General.ROW_DATA_START, Constants.General.ROW_COLUMN_NAME, Me.mobjRecordHelper, Me)
                 End If
 
             End If
@@ -206,7 +207,7 @@ Partial Public Class frmContractNseCurrency
         ReSetproperties()
     End Sub
 
-    Private Sub NCCSearchButtonClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub NCCSearchButtonClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NCCSearchButton.Click
         Dim strParameters(7) As String
         Dim strValues(7) As String
         Dim pstrContractListOutputString As String = strEmpty
@@ -229,8 +230,8 @@ Partial Public Class frmContractNseCurrency
             strParameters(SearchParameters.ExpiryDate) = SearchConstants.PARAMEXPIRYDATE
             ' The chosen expiry is converted to the long form the server expects for NSE currency
             ' contracts.
-            strValues(SearchParameters.ExpiryDate) = _objUtilityScript.GetLongExpiryDateForScript(
-                CInt(Constants.General.EX_NSE_VALUE), Me.NCCExpiryDateControl.ExpiryDate, Constants.General.MKT_CURRENCY_VALUE)
+            strValues(SearchParameters.ExpiryDate) = CStr(_objUtilityScript.GetLongExpiryDateForScript(
+                CInt(Constants.General.EX_NSE_VALUE), Me.NCCExpiryDateControl.ExpiryDate, CInt(Constants.General.MKT_CURRENCY_VALUE)))
 
             strParameters(SearchParameters.OptionType) = SearchConstants.PARAMOPTIONTYPE
             strValues(SearchParameters.OptionType) = Me.NCCOptionType.Text
@@ -335,7 +336,7 @@ Partial Public Class frmContractNseCurrency
                 Me.NCCScriptToken.Text = CStr(plngToken)
             End If
 
-            Me.dockmanger.HideAllContents()
+            CType(Me.dockmanger, Crownwood.Magic.Docking.DockingManager).HideAllContents()
 
             Me.NCCSearchButton.PerformClick()
             ' With at least one match, the first one is selected and its details are loaded.
@@ -354,7 +355,7 @@ Partial Public Class frmContractNseCurrency
             If Me.FillDetailsTabWithContractInfo() Then
                 Me.pnlTopLevel.Visible = False
                 Me.LeftOptionPanel.Visible = False
-                FillPresentationFromRecHelper(NCCDetailsTab.Controls, Constants.General.ROW_DATA_START, Constants.General.ROW_COLUMN_NAME, Me.mobjRecordHelper, Me)
+                LoadControlValues(NCCDetailsTab.Controls, Constants.General.ROW_DATA_START, Constants.General.ROW_COLUMN_NAME, Me.mobjRecordHelper, Me)
 
             End If
         Catch excp As Exception

@@ -1,6 +1,7 @@
-''' <summary>The fixed texts of the ZALVITRO contract screen.</summary>
+''' <summary>The fixed texts of the contract screens.</summary>
 Friend Module StaticStore
     Friend Const cstrEmpty As String = ""
+    Friend Const strEmpty As String = ""
     Friend Const cstrSpace As String = " "
     Friend Const cstrF As String = "F"
     Friend Const cstrONE As String = "1"

@@ -5,7 +5,8 @@ Imports Constants
 Imports RecordSplitter
 Imports CommonDialog
 Imports ExpiryDateControl
-Imports ContractSelector
+Imports Constants.General
+Imports Common
 Imports MagicLibrary
 
 Partial Public Class frmContractNCDEX
@@ -37,12 +38,12 @@ Partial Public Class frmContractNCDEX
         objScripts = UtilitiesHelper.UtilityScript.GetInstance
         ucExpiry.ExpiryDates = objScripts.FetchScriptExpiryDates(General.EX_NCDEX_VALUE, General.MKT_COMMODITIES_VALUE)
         fillScripts.Choices = objScripts.GetScriptSymbols(General.EX_NCDEX_VALUE, General.MKT_COMMODITIES_VALUE)
-        Utilities.UtilityForms.ClearTextBoxes(pnlInput.Controls)
+        ClearControls(pnlInput.Controls)
 
         ' Fetching stays disabled until a search has filled the list.
         btnFetchRecords.Enabled = False
 
-        MyBase.CopyPanel(Me, cntxtMnuNCDEXBSE, mstrWindowText + LocaleInfo.Messages.NCDEX_FILE_NAME, 3, lsvNCDEX, dockmanger)
+        AddDockingContent(Me, cntxtMnuNCDEXBSE, mstrWindowText + LocaleInfo.Messages.NCDEX_FILE_NAME, 3, lsvNCDEX, dockmanger)
 
     End Sub
 
@@ -108,14 +109,14 @@ Partial Public Class frmContractNCDEX
     Private Sub ShowHideNextTab()
         Dim objControls As Control.ControlCollection
         objControls = Me.pnlInput.Controls
-        Utilities.UtilityValidate.ShowHideNextTab(objControls)
+        ClearControls(objControls)
     End Sub
 
 
     Public Sub ResetSearchPanel()
         Dim objControls As Control.ControlCollection
         objControls = Me.pnlInput.Controls
-        Utilities.UtilityForms.ClearTextBoxes(objControls)
+        ClearControls(objControls)
         fillScripts.Text = LocaleInfo.General.NONE_TEXT
         ' Symbol choices are fetched again on reset, so the picker reflects the current NCDEX
         ' commodity list.
@@ -210,7 +211,7 @@ Partial Public Class frmContractNCDEX
                     strExpiryDate = records.getFieldByName(intIndex, NCDEXContractBean.f_ExpiryDate)
                     strStrikePrice = records.getFieldByName(intIndex, NCDEXContractBean.f_StrikePrice)
                     strOptionType = records.getFieldByName(intIndex, NCDEXContractBean.f_OptionType)
-                    lsvNCDEX.Items.Add(New SearchListViewItem(strId, strSymbol, strInstrumentType, strExpiryDate, strStrikePrice, strOptionType, strToken))
+                    lsvNCDEX.Items.Add(New ContractListViewItem(strId, strSymbol, strInstrumentType, strExpiryDate, strStrikePrice, strOptionType, strToken))
                 Next
             End If
             lsvNCDEX.ResumeLayout()
@@ -226,7 +227,7 @@ Partial Public Class frmContractNCDEX
     End Sub
 
 
-    Private Sub BtnFetchRecords_Click(ByVal e As System.Object, ByVal m As System.EventArgs)
+    Private Sub BtnFetchRecords_Click(ByVal e As System.Object, ByVal m As System.EventArgs) Handles btnFetchRecords.Click
 
 
         Try
@@ -235,13 +236,13 @@ Partial Public Class frmContractNCDEX
             ' Only the first selected item is used when several are selected.
             If (lsvNCDEX.SelectedItems.Count > 0) Then
                 pnlInput.Enabled = True
-                Dim objSearchListViewItem As SearchListViewItem = lsvNCDEX.SelectedItems(0)
+                Dim objSearchListViewItem As ContractListViewItem = lsvNCDEX.SelectedItems(0)
                 ' CLng throws on a non-numeric Id, and the exception is logged by the Catch below.
-                mlngId = CLng(objSearchListViewItem.Id)
+                mlngId = CLng(objSearchListViewItem.ItemCode)
                 If (GetContract()) Then
                     ' Details are loaded only when GetContract succeeded, which keeps objRecord in
                     ' step with the selected item.
-                    Utilities.UtilityForms.LoadTextBox(pnlInput.Controls, ROW_DATA_START, ROW_COLUMN_NAME, objRecord, Me)
+                    LoadControlValues(pnlInput.Controls, ROW_DATA_START, ROW_COLUMN_NAME, objRecord, Me)
                 End If
             End If
         Catch ex As Exception
@@ -352,7 +353,7 @@ Partial Public Class frmContractNCDEX
 
     End Sub
 
-    Private Sub LsvColumnClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs)
+    Private Sub LsvColumnClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles lsvNCDEX.ColumnClick
         Dim objSort As New InheritedList.InheritedList.SortClass
 
         Try
@@ -420,7 +421,7 @@ Partial Public Class frmContractNCDEX
         End Try
     End Sub
 
-    Private Sub LsvDoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub LsvDoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lsvNCDEX.DoubleClick
         If (lsvNCDEX.SelectedItems.Count > 0) Then
             ' This calls the handler directly, so it runs even while btnFetchRecords is disabled.
             BtnFetchRecords_Click(Me, New EventArgs)

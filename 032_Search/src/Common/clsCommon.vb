@@ -116,7 +116,7 @@ Friend Module clsCommon
     End Sub
 
     <System.Diagnostics.CodeAnalysis.SuppressMessage("Microsoft.Performance", "CA1811:AvoidUncalledPrivateCode")> _
-   Public Sub AddDockingContent(ByRef pConatainForm As ContainerControl, ByRef m_pnlSearch As GUI.cmpPanel, ByVal StrContent As String, ByVal IntState As Integer, ByRef m_pnlLogPanel As GUI.cmpPanel, ByRef DockingManager As Object)
+   Public Sub AddDockingContent(ByRef pConatainForm As ContainerControl, ByRef m_pnlSearch As GUI.cmpPanel, ByVal StrContent As String, ByVal IntState As Integer, ByVal m_pnlLogPanel As Control, ByRef DockingManager As Object)
         Try
             ReadThemeSettings()
             If DockingManager Is Nothing Then DockingManager = New Crownwood.Magic.Docking.DockingManager(pConatainForm)

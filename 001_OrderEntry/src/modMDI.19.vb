@@ -300,6 +300,122 @@ Partial Module modMDI
         End Sub
     End Class
 
+    ''' <summary>
+    ''' The ports file of one connection profile as the connection settings control names it.
+    ''' IP1 is the broadcast server address, IP2 the broadcast receive address and the multicast
+    ''' type the broadcast mode.
+    ''' </summary>
+    Public Class ConfigEntities
+        Inherits ConnPorts
+
+        Public Sub ReadSettings(ByVal pstrProfile As String)
+            ReadPorts(pstrProfile)
+        End Sub
+        Public Sub SaveSettings(ByVal pstrProfile As String)
+            SavePorts(pstrProfile)
+        End Sub
+        Public Function GetConnectionType() As String
+            Return ConnectionMode
+        End Function
+        Public Sub SetConnectionType(ByVal pstrValue As String)
+            ConnectionMode = pstrValue
+        End Sub
+        Public Function GetIP1() As String
+            Return BroadcastServerIP
+        End Function
+        Public Sub SetIP1(ByVal pstrValue As String)
+            BroadcastServerIP = pstrValue
+        End Sub
+        Public Function GetIP2() As String
+            Return BroadcastReceiveIP
+        End Function
+        Public Sub SetIP2(ByVal pstrValue As String)
+            BroadcastReceiveIP = pstrValue
+        End Sub
+        Public Function GetInteractiveIP() As String
+            Return InteractiveIP
+        End Function
+        Public Sub SetInteractiveIP(ByVal pstrValue As String)
+            InteractiveIP = pstrValue
+        End Sub
+        Public Function GetMulType() As String
+            Return BroadcastMode
+        End Function
+        Public Sub SetMulType(ByVal pstrValue As String)
+            BroadcastMode = pstrValue
+        End Sub
+        Public Function GetHTTPFlag() As Boolean
+            Return BroadCastOverHTTP
+        End Function
+        Public Sub SetHTTPFlag(ByVal pblnValue As Boolean)
+            BroadCastOverHTTP = pblnValue
+        End Sub
+    End Class
+
+    ''' <summary>
+    ''' The ports file of one connection profile as the set-connection window names it: each value
+    ''' is read by calling its member without an argument and written by calling it with one.
+    ''' </summary>
+    Public Class UserSelectedSettings
+        Inherits ConnPorts
+
+        Public Sub ShowSettings(ByVal pstrProfile As String)
+            ReadPorts(pstrProfile)
+        End Sub
+        Public Sub SaveSettings(ByVal pstrProfile As String)
+            SavePorts(pstrProfile)
+        End Sub
+        Public Overloads Function ConnectionType() As String
+            Return ConnectionMode
+        End Function
+        Public Overloads Sub ConnectionType(ByVal pstrValue As String)
+            ConnectionMode = pstrValue
+        End Sub
+        Public Overloads Function ServerIp() As String
+            Return BroadcastServerIP
+        End Function
+        Public Overloads Sub ServerIp(ByVal pstrValue As String)
+            BroadcastServerIP = pstrValue
+        End Sub
+        Public Overloads Function RecieveIp() As String
+            Return BroadcastReceiveIP
+        End Function
+        Public Overloads Sub RecieveIp(ByVal pstrValue As String)
+            BroadcastReceiveIP = pstrValue
+        End Sub
+        Public Overloads Function InteractiveIP() As String
+            Return MyBase.InteractiveIP
+        End Function
+        Public Overloads Sub InteractiveIP(ByVal pstrValue As String)
+            MyBase.InteractiveIP = pstrValue
+        End Sub
+        Public Overloads Function TransmissionType() As String
+            Return BroadcastMode
+        End Function
+        Public Overloads Sub TransmissionType(ByVal pstrValue As String)
+            BroadcastMode = pstrValue
+        End Sub
+    End Class
+
+    ''' <summary>
+    ''' The connection modes of the ports file (its CONNECTIONMODE values).
+    ''' </summary>
+    Public Class ConnectionType
+        Public Const VSAT As String = "VSAT"
+        Public Const DIALUP As String = "DIALUP"
+        Public Const LeasedLINE As String = "LEASEDLINE"
+        Public Const LocalLAN As String = "LOCALLAN"
+    End Class
+
+    ''' <summary>
+    ''' The broadcast modes of the ports file (its BROADCASTMODE values).
+    ''' </summary>
+    Public Class TransmissionType
+        Public Const UDP As String = "UDP"
+        Public Const TCP As String = "TCP"
+        Public Const MULTICAST As String = "MULTICAST"
+    End Class
+
 #End Region
 
 End Module

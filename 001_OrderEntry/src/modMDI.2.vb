@@ -231,6 +231,11 @@ Partial Module modMDI
     Public gblnRolesAndActions As Boolean = False
 
     Public gobjMyCustomSetting As New MyCustomSetting()
+    ''' <summary>
+    ''' The user's own settings of the session; the program reads none of them yet.
+    ''' </summary>
+    Public Class MyCustomSetting
+    End Class
 
     Public gobjDeniedHash As New ArrayList()
     Public gobjGrantHash As New ArrayList()

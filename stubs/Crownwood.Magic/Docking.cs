@@ -15,6 +15,9 @@ namespace Crownwood.Magic.Docking
     {
         public Content(DockingManager manager) { Manager = manager; }
         public DockingManager Manager { get; private set; }
+        public DockingManager DockingManager { get { return Manager; } }
+        /// <summary>The auto-hide strip holding the content; no content is ever auto-hidden here.</summary>
+        public AutoHidePanel AutoHidePanel { get; set; }
         public Control Control { get; set; }
         public string Title { get; set; }
         public string FullTitle { get; set; }
@@ -43,6 +46,11 @@ namespace Crownwood.Magic.Docking
         public Color BackColor { get; set; }
         public Color ActiveTextColor { get; set; }
         public Color InactiveTextColor { get; set; }
+        /// <summary>Raised before the manager's own context menu shows; cancelling keeps it closed.</summary>
+        public event ContextHandler ContextMenu;
+        /// <summary>Raised before a content is hidden; cancelling keeps it shown.</summary>
+        public event ContentHidingHandler ContentHiding;
+
 
         /// <summary>Docks the content's control on the side its state names, at its display size.</summary>
         public WindowContent AddContentWithState(Content content, State state)
@@ -69,5 +77,40 @@ namespace Crownwood.Magic.Docking
             if (control.Parent != Container) Container.Controls.Add(control);
             if (InnerControl != null) { InnerControl.Dock = DockStyle.Fill; InnerControl.BringToFront(); }
         }
+    }
+
+    public delegate void ContextHandler(Crownwood.Magic.Menus.PopupMenu popup, System.ComponentModel.CancelEventArgs e);
+    public delegate void ContentHidingHandler(Content c, System.ComponentModel.CancelEventArgs e);
+
+    /// <summary>The strip on a side of the container from which auto-hidden contents slide in.</summary>
+    public class AutoHidePanel
+    {
+        /// <summary>Shows the content's control.</summary>
+        public void BringContentIntoView(Content content)
+        {
+            if (content.Control != null) { content.Control.Visible = true; content.Control.BringToFront(); }
+        }
+    }
+
+    /// <summary>Puts a content back docked on the side it names.</summary>
+    public class RestoreAutoHideState
+    {
+        private readonly State mState;
+        private readonly Content mContent;
+        public RestoreAutoHideState(State state, Content content) { mState = state; mContent = content; }
+
+        public void PerformRestore(DockingManager manager)
+        {
+            if (mContent.Control != null) mContent.Control.Visible = true;
+            manager.AddContentWithState(mContent, mState);
+        }
+    }
+}
+
+namespace Crownwood.Magic.Menus
+{
+    /// <summary>The docking manager's context menu.</summary>
+    public class PopupMenu
+    {
     }
 }

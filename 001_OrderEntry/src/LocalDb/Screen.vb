@@ -1,5 +1,7 @@
 Imports System.Text
 Imports Infrastructure
+Imports Utilities
+Imports InheritedList.LocalDb
 
 Namespace LocalDb
     ''' <summary>

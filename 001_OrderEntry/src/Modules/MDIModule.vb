@@ -382,5 +382,12 @@ Namespace Modules
         End Sub
 #End Region
 
+        ''' <summary>
+        ''' What GetDefaultUserId reads from the default-user file.
+        ''' </summary>
+        Public Enum FileFolderType
+            DefaultUserId
+            StartInDirectory
+        End Enum
     End Module
 End Namespace

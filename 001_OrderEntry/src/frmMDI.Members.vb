@@ -781,18 +781,18 @@ Partial Public Class frmMDI
     Private IsAnyMasterDownloadInProcess As Boolean
     Private MyApplication As Object
     ''' <summary>The open windows by name; the same table as the one Settings keeps.</summary>
-    Private ReadOnly Property g_FormList As Hashtable
+    Private Shared ReadOnly Property g_FormList As Hashtable
         Get
             Return Settings.htOpenForms
         End Get
     End Property
-    Private g_isFwdProcessInProgress As Object
-    Private SendTradeFlag As Object
-    Private g_frmPortfolio As Object
-    Private g_gui As Object
-    Private g_BlnAllowRefreshData As Object
-    Private txtboxMsgboardUC As Object
-    Private g_isMsgBoardFontFromFile As Object
+    Private Shared g_isFwdProcessInProgress As Object
+    Private Shared SendTradeFlag As Object
+    Private Shared g_frmPortfolio As Object
+    Private Shared g_gui As Object
+    Private Shared g_BlnAllowRefreshData As Object
+    Private Shared txtboxMsgboardUC As Object
+    Private Shared g_isMsgBoardFontFromFile As Object
     Private gobjZALVITROBroadcastReader As Object
     Private gobjNSEBroadcastReader As Object
     Private gblnIsConnected As Boolean

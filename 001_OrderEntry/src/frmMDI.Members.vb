@@ -131,6 +131,48 @@ Partial Public Class frmMDI
 #End Region
 
 #Region "Objects under the names the main window's routines use"
+    Private ReadOnly Property MDIForm As frmMDI
+        Get
+            Return Me
+        End Get
+    End Property
+    Private ReadOnly Property UserPreference As Utilities.UtilitiesHelper.UtilityConnParameters
+        Get
+            Return gobjUtilityConnParameters
+        End Get
+    End Property
+    Private ReadOnly Property UtilityConParameters As Utilities.UtilitiesHelper.UtilityConnParameters
+        Get
+            Return gobjUtilityConnParameters
+        End Get
+    End Property
+    ''' <summary>The keys of the option chain and depth windows of another front end; none is open here.</summary>
+    Private ReadOnly Property GetCurrentKeysCOV As String
+        Get
+            Return String.Empty
+        End Get
+    End Property
+    Private ReadOnly Property GetCurrentKeysCOV1 As String
+        Get
+            Return String.Empty
+        End Get
+    End Property
+    Private ReadOnly Property GetCurrentKeysCOV3 As String
+        Get
+            Return String.Empty
+        End Get
+    End Property
+    ''' <summary>The order books by tab; the program keeps one order book, the one the login makes.</summary>
+    Private ReadOnly Property GETListOrderForm As Hashtable
+        Get
+            Dim objBooks As New Hashtable()
+            If 큕.Globals.gfrmOrders IsNot Nothing Then objBooks.Add(0, 큕.Globals.gfrmOrders)
+            Return objBooks
+        End Get
+    End Property
+    Private Function GETSelectedListOrderTabID() As Integer
+        Return 0
+    End Function
     ''' <summary>The exchange, market and segment look-ups of the session (ids and names).</summary>
     Private ReadOnly Property ExchangeDictionary As Utilities.UtilitiesHelper.UtilityEMS
         Get
@@ -192,17 +234,17 @@ Partial Public Class frmMDI
     ''' <summary>The order and trade books that the login creates.</summary>
     Private ReadOnly Property ListOrdersForm As frmListOrders
         Get
-            Return Globals.gfrmOrders
+            Return 큕.Globals.gfrmOrders
         End Get
     End Property
     Private ReadOnly Property ListTradesForm As frmListTrades
         Get
-            Return Globals.gfrmTrades
+            Return 큕.Globals.gfrmTrades
         End Get
     End Property
     Private ReadOnly Property ListFormA As frmListNetPosition
         Get
-            Return Globals.gfrmNetPosition
+            Return 큕.Globals.gfrmNetPosition
         End Get
     End Property
     ''' <summary>The panels that hold the index boxes and the indices strip.</summary>
@@ -412,10 +454,10 @@ Partial Public Class frmMDI
     Private enmScreens As Object
     Private Property frmOBTradeBook As frmListTrades
         Get
-            Return Globals.gfrmTrades
+            Return 큕.Globals.gfrmTrades
         End Get
         Set(ByVal value As frmListTrades)
-            Globals.gfrmTrades = value
+            큕.Globals.gfrmTrades = value
         End Set
     End Property
     Private frmOBRMS As frmUserMarginDetail

@@ -252,7 +252,7 @@ Partial Public Class frmMDI
         UpgradeVersion()
     End Sub
     Private Sub ZALROROSummaryToolStripMenuItem_Click()
-        ZALROROSummaryEventEventHandler()
+        If objZALROROSummaryMain IsNot Nothing Then objZALROROSummaryMain.Show()
     End Sub
     Private Sub mntSyncToServer_Click()
         mntDownloadServerMW_Click()

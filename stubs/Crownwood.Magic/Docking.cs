@@ -39,6 +39,11 @@ namespace Crownwood.Magic.Docking
     public class DockingManager
     {
         public DockingManager(ContainerControl container) { Container = container; }
+        public DockingManager(ContainerControl container, Common.VisualStyle style) : this(container) { }
+        /// <summary>Before a content is hidden, and before the docking context menu opens; the stand-in does neither.</summary>
+        public event System.Action<Content, System.ComponentModel.CancelEventArgs> ContentHiding;
+        public event System.Action<Menus.PopupMenu, System.ComponentModel.CancelEventArgs> ContextMenu;
+        public bool AutoResize { get; set; }
         public ContainerControl Container { get; private set; }
         /// <summary>The control that fills what the docked contents leave free.</summary>
         public Control InnerControl { get; set; }
@@ -77,6 +82,10 @@ namespace Crownwood.Magic.Docking
             if (control.Parent != Container) Container.Controls.Add(control);
             if (InnerControl != null) { InnerControl.Dock = DockStyle.Fill; InnerControl.BringToFront(); }
         }
+
+        /// <summary>Shows, or hides, the controls of every content.</summary>
+        public void ShowAllContents() { foreach (Content content in Contents) if (content.Control != null) content.Control.Visible = true; }
+        public void HideAllContents() { foreach (Content content in Contents) if (content.Control != null) content.Control.Visible = false; }
     }
 
     public delegate void ContextHandler(Crownwood.Magic.Menus.PopupMenu popup, System.ComponentModel.CancelEventArgs e);
@@ -113,4 +122,15 @@ namespace Crownwood.Magic.Menus
     public class PopupMenu
     {
     }
+}
+
+namespace Crownwood.Magic.Common
+{
+    public enum VisualStyle { IDE, Plain }
+}
+
+namespace Crownwood.Magic.Menus
+{
+    /// <summary>The docking context menu, which the stand-in does not show.</summary>
+    public class PopupMenu { }
 }

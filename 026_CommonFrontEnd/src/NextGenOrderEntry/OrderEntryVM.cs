@@ -13,10 +13,13 @@ using System.Windows.Baml2006;
 using System.Windows.Media;
 using static CommonFrontEnd.Common.Enumerations;
 using Utilities;
+using CommonFunctions = CommonFrontEnd.Common.CommonFunctions;
 using SharedMemories = CommonFrontEnd.SharedMemories;
 
 namespace NextGenOrderEntry
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using OrderEntry = MarketWatch.Shared.SessionData;
     partial class OrderEntryVM : CommonFrontEnd.ViewModel.BaseViewModel
     {
         #region Properties

@@ -7,6 +7,7 @@ using CommonFrontEnd.Model.Trade;
 using CommonFrontEnd.Processor.Auction;
 using CommonFrontEnd.Processor.Trade;
 using CommonFrontEnd.View.Auction;
+using AuctionPending = CommonFrontEnd.View.Auction.AuctionPending;
 using CommonFrontEnd.View.Order;
 using CommonFrontEnd.View.Trade;
 using CommonFrontEnd.ViewModel;
@@ -24,6 +25,8 @@ using System.Windows.Input;
 
 namespace CommonFrontEnd.SharedMemories
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using UtilityRoles = MarketWatch.Shared.SessionData;
     public static partial class MemoryManager
     {
         public static void OpenAuctionScreen(string screenName)

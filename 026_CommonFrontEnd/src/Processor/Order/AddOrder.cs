@@ -1,5 +1,7 @@
 namespace CommonFrontEnd.Processor.Order
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using App = MarketWatch.Shared.SessionData;
     using Constants = CommonFrontEnd.Constants;
     using BOWOrderRequest = BroadcastReceiver.BOWOrderRequest;
     using System;
@@ -81,7 +83,7 @@ namespace CommonFrontEnd.Processor.Order
 
                 }
                 else
-                    MessageBox.Show(Constants.MaximumOrderTosend);
+                    ShowMaximumOrderTosend();
             }
             catch (Exception exp)
             {
@@ -137,7 +139,7 @@ namespace CommonFrontEnd.Processor.Order
                     eOrderRequest = this.ConvertBOWRequestMessage(oOrderModel);
                 }
                 else
-                    MessageBox.Show(Constants.MaximumOrderTosend);
+                    ShowMaximumOrderTosend();
             }
             catch (Exception exp)
             {
@@ -408,7 +410,7 @@ namespace CommonFrontEnd.Processor.Order
                         // and exits the application.
                         if (MemoryManager.OrderDictionary.ContainsKey(strDictKey) && objOrder.OrderAction == Constants.AmendOrder)
                         {
-                            MessageBox.Show(Constants.OrderExistMessage, Constants.Warning, MessageBoxButton.OK, MessageBoxImage.Error);
+                            ShowOrderExistMessage();
                             MainWindowVM.ExitApplication();
                         }
 
@@ -564,6 +566,18 @@ namespace CommonFrontEnd.Processor.Order
                 if (oOrderReply != null)
                     RemoveFromDummyOrderMemory(oOrderReply.MessageTag);
             }
+        }
+
+        // The message boxes (WPF) are methods of their own, so that the callers load where the
+        // screens can't.
+        private static void ShowMaximumOrderTosend()
+        {
+            MessageBox.Show(Constants.MaximumOrderTosend);
+        }
+
+        private static void ShowOrderExistMessage()
+        {
+            MessageBox.Show(Constants.OrderExistMessage, Constants.Warning, MessageBoxButton.OK, MessageBoxImage.Error);
         }
     } 
 }

@@ -290,12 +290,6 @@ Namespace Resources
             End Get
         End Property
 
-        Friend Shared ReadOnly Property scripCode() As String
-            Get
-                Return "scripCode"
-            End Get
-        End Property
-
         Friend Shared ReadOnly Property scripName() As String
             Get
                 Return "scripName"

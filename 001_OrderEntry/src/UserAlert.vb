@@ -67,7 +67,7 @@ Public Class UserAlert
                 pstrMBPKey.Append(Constants.MBPBean.FIELD_SEPERATOR)
                 pstrMBPKey.Append(Token)
                 pstrMBPKey.Append(Constants.MBPBean.FIELD_SEPERATOR)
-                pstrMBPKey.Append(GetExchangeString(ExchangeId))
+                pstrMBPKey.Append(gobjUtilityEMS.GetExchangeString(CStr(ExchangeId)))
             Else
                 pstrMBPKey.Append(69)
                 pstrMBPKey.Append(Constants.MBPBean.START_OF_CONTENT)
@@ -119,13 +119,13 @@ Public Class UserAlert
         End If
 
         pstrSb.Append(MyKey)
-        pstrSb.Append(Constants.General.FIELD_SEPERATOR)
+        pstrSb.Append(Constants.General.HASH)
         ' Index form is MyKey, separator, Token; otherwise exchange and market sit between them.
         If Not Is_IndexAlert Then
             pstrSb.Append(ExchangeId)
-            pstrSb.Append(Constants.General.FIELD_SEPERATOR)
+            pstrSb.Append(Constants.General.HASH)
             pstrSb.Append(MarketId)
-            pstrSb.Append(Constants.General.FIELD_SEPERATOR)
+            pstrSb.Append(Constants.General.HASH)
         End If
         pstrSb.Append(Token)
 

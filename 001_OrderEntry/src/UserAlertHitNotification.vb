@@ -36,8 +36,8 @@ Public Class UserAlertHitNotification
     Public Property Symbol As String = getEmptyString()
 
     ''' <summary>
-    ''' Splits the stored key on '^' and, when the first field is 60, rejoins the rest with the
-    ''' general separator: "60^1^2" becomes 1, separator, 2. Any other prefix, a non-numeric one or
+    ''' Splits the stored key on HASH and, when the first field is 60, rejoins the rest with the
+    ''' general separator: "60#1#2" becomes 1, separator, 2. Any other prefix, a non-numeric one or
     ''' a missing key gives an empty string.
     ''' </summary>
     Public ReadOnly Property Key As String
@@ -45,7 +45,7 @@ Public Class UserAlertHitNotification
             Try
                 Dim mstrKey As String = getEmptyString()
 
-                Dim fxdSplitUnsplit() As String = strMessageKey.Split("^"c)
+                Dim fxdSplitUnsplit() As String = strMessageKey.Split(Constants.General.HASH)
 
                 If fxdSplitUnsplit(0) = 60 Then
                     mstrKey = String.Join(Constants.General.FIELD_SEPERATOR, fxdSplitUnsplit, 1, fxdSplitUnsplit.Length - 1)

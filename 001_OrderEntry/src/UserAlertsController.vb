@@ -62,7 +62,7 @@ Public Class UserAlertsController
     Public Sub New()
 
         Try
-            If LocalDbUtility.OpenUserSpecificDatabase(UTILS_OBJ.GSQLiteConn, UTILS_OBJ.GobjFastTrader.UserId, Constants.General.DATABASE_USER_ALERTS, False) Then
+            If LocalDbUtility.OpenUserSpecificDatabase(gobjUserAlertConnection, gobjUtilityLoginDetails.UserId, Constants.General.DATABASE_USER_ALERTS, False) Then
                 LoadAlertDetails()
                 OpenAlertTable()
                 LoadAlerts()
@@ -81,14 +81,14 @@ Public Class UserAlertsController
     Private Sub LoadAlertDetails()
         ' Every query here locks the shared connection, so loading cannot overlap an add or an
         ' edit.
-        SyncLock UTILS_OBJ.GSQLiteConn
+        SyncLock gobjUserAlertConnection
             Dim cmd As SQLiteCommand = Nothing
             Dim da As SQLiteDataAdapter = Nothing
             Dim oDs As New DataSet
             Dim oDr As DataRow
             Dim intAlertId As Integer
             Try
-                cmd = UTILS_OBJ.GSQLiteConn.CreateCommand()
+                cmd = gobjUserAlertConnection.CreateCommand()
                 cmd.CommandType = CommandType.Text
                 ' The query constant must end inside a quoted date. The current time in DateFormat
                 ' and the closing quote complete it.
@@ -148,12 +148,12 @@ Public Class UserAlertsController
     End Sub
 
     Private Sub OpenAlertTable()
-        SyncLock UTILS_OBJ.GSQLiteConn
-            Dim cmd As SQLiteCommand = UTILS_OBJ.GSQLiteConn.CreateCommand()
+        SyncLock gobjUserAlertConnection
+            Dim cmd As SQLiteCommand = gobjUserAlertConnection.CreateCommand()
             Try
                 cmd.CommandType = CommandType.Text
                 cmd.CommandText = Constants.UserAlertsController.SqlLiteOpenAlertTablesQuery1 & DateTime.Now.ToString(Constants.UserAlertsController.DateFormat) &
-                                   Constants.UserAlertsController.SqlLiteOpenAlertTablesQuery2 & UTILS_OBJ.GobjFastTrader.UserId &
+                                   Constants.UserAlertsController.SqlLiteOpenAlertTablesQuery2 & gobjUtilityLoginDetails.UserId &
                                    Constants.UserAlertsController.SqlLiteOpenAlertTablesQuery3 & DateTime.Now.ToString(Constants.UserAlertsController.DateFormat) &
                                    Constants.UserAlertsController.SqlLiteOpenAlertTablesQuery4
                 cmd.ExecuteNonQuery()
@@ -208,20 +208,20 @@ Public Class UserAlertsController
     End Sub
 
     Private Sub AlertHitNotification(ByVal pdblUniqueMessageKey As String, ByVal pintPriceType As String, ByVal pintValueType As String, ByVal pintUserAlertId As String, ByVal pintExchangeId As String, ByVal pintToken As String, ByVal pintAlertId As String, ByVal pintUserId As String, ByVal pintType As String, ByVal pintValue As String, ByVal pdblMessageKey As String, ByVal pintIndexLabel As String)
-        If (UTILS_OBJ.GUserAlertBroadcast IsNot Nothing) Then
+        If (gobjUserAlertsHit IsNot Nothing) Then
             Try
                 If (pintPriceType = Constants.UserAlertDetailBean.PRICETYPE_INDEX_VALUE OrElse pintPriceType = Constants.UserAlertDetailBean.PRICETYPE_INDEXCHANGE_PERCENTAGE_VALUE OrElse pintPriceType = Constants.UserAlertDetailBean.PRICETYPE_INDEXCHANGE_VALUE) Then
                     Dim indData As Indices
-                    ' Index hit keys must carry the index id as the second '^'-separated field. A
-                    ' key without '^' throws here, and the hit is logged and not forwarded.
-                    Dim arr_IndexMessage As String() = pdblMessageKey.Split("^"c)
-                    indData = DirectCast(UTILS_OBJ.GobjIndices.gobjIndicesById(arr_IndexMessage(1)), Indices)
+                    ' Index hit keys must carry the index id as the second HASH-separated field. A
+                    ' key without HASH throws here, and the hit is logged and not forwarded.
+                    Dim arr_IndexMessage As String() = pdblMessageKey.Split(Constants.General.HASH)
+                    indData = DirectCast(gobjUtilityScript.gobjIndicesById(arr_IndexMessage(1)), Indices)
                     If (Not indData Is Nothing) Then
                         pintIndexLabel = indData.Label
                     End If
                 End If
                 ' When GUserAlertBroadcast is Nothing, the hit is not passed on.
-                UTILS_OBJ.GUserAlertBroadcast.Add(New UserAlertHitNotification(pdblUniqueMessageKey, pintPriceType, pintValueType, pintUserAlertId, pintExchangeId, pintToken, pintAlertId, pintUserId, pintType, pintValue, pdblMessageKey, pintIndexLabel))
+                gobjUserAlertsHit.Add(New UserAlertHitNotification(pdblUniqueMessageKey, pintPriceType, pintValueType, pintUserAlertId, pintExchangeId, pintToken, pintAlertId, pintUserId, pintType, pintValue, pdblMessageKey, pintIndexLabel))
             Catch oEx As Exception
                 Logger.WriteLog(Constants.UserAlertsController.AlertHitException & oEx.Message)
             End Try
@@ -455,7 +455,7 @@ Public Class UserAlertsController
                 ' is the token sent in the request.
                 arr_Message = CType(obj_AllMBPMessage(intIndex), String).Split(","c)
                 If CType(arr_Message(0), Double) = Security_Index.Security Then
-                    strMessageKey = UTILS_OBJ.GetOpenMBPMessageString(UTILS_OBJ.MBPRequester.UserAlerts, True, arr_Message(1))
+                    strMessageKey = GetMBPMessageString(MBPMessageCalledFrom.UserAlert, True, arr_Message(1))
                 Else
                     ' Forced here, so the open request is built even when the token is already
                     ' open.
@@ -490,13 +490,13 @@ Public Class UserAlertsController
             For intIndex As Integer = 0 To obj_MessageValues.Count - 1
                 Dim arr_Message As String() = CType(obj_MessageValues(intIndex), String).Split(","c)
                 If CType(arr_Message(0), Double) = Security_Index.Security Then
-                    Dim strOpenMBPMsg As String = UTILS_OBJ.GetOpenMBPMessageString(UTILS_OBJ.MBPRequester.UserAlerts, True, arr_Message(1))
-                    UTILS_OBJ.BroadcastMessagesToMB(strOpenMBPMsg)
+                    Dim strOpenMBPMsg As String = GetMBPMessageString(MBPMessageCalledFrom.UserAlert, True, arr_Message(1))
+                    SendMessagesOverSocket(strOpenMBPMsg)
                 Else
                     ' A single or full open never forces an index request, so a token already open
                     ' for UserAlerts is not requested again.
                     Dim strOpenMBPMsg As String = GetOpenMBPMessageStringForIndices(True, arr_Message(1), False)
-                    UTILS_OBJ.BroadcastMessagesToMB(strOpenMBPMsg)
+                    SendMessagesOverSocket(strOpenMBPMsg)
                 End If
             Next
         End If
@@ -518,13 +518,13 @@ Public Class UserAlertsController
             For intIndex As Integer = 0 To obj_MessageValues.Count - 1
                 Dim arr_Message As String() = CType(obj_MessageValues(intIndex), String).Split(","c)
                 If CType(arr_Message(0), Double) = Security_Index.Security Then
-                    Dim strOpenMBPMsg As String = UTILS_OBJ.GetOpenMBPMessageString(UTILS_OBJ.MBPRequester.UserAlerts, False, arr_Message(1))
-                    UTILS_OBJ.BroadcastMessagesToMB(strOpenMBPMsg)
+                    Dim strOpenMBPMsg As String = GetMBPMessageString(MBPMessageCalledFrom.UserAlert, False, arr_Message(1))
+                    SendMessagesOverSocket(strOpenMBPMsg)
                 Else
                     ' When closing everything the index close is forced. A single close depends on
                     ' the IsTokenOpen check.
                     Dim strOpenMBPMsg As String = GetOpenMBPMessageStringForIndices(False, arr_Message(1), pblnCloseAll)
-                    UTILS_OBJ.BroadcastMessagesToMB(strOpenMBPMsg)
+                    SendMessagesOverSocket(strOpenMBPMsg)
                 End If
             Next
         End If
@@ -535,7 +535,7 @@ Public Class UserAlertsController
         ' Gives an empty string when the token is reported open for UserAlerts and blnForceClose
         ' is False. This check is the same for open and close messages. pstrToken must convert to
         ' an Integer.
-        If blnForceClose OrElse Not UTILS_OBJ.IsTokenOpen(UTILS_OBJ.MBPRequester.UserAlerts, CType(pstrToken, Integer)) Then
+        If blnForceClose OrElse Not CheckifIndexMessageAlreadySent(MBPMessageCalledFrom.UserAlert, CType(pstrToken, Integer)) Then
             ' The message is MSG_2 to open or MSG_3 to close, then user id, login key and token,
             ' each separated by the tilde symbol.
             If (pblnOpen) Then
@@ -544,9 +544,9 @@ Public Class UserAlertsController
                 sbMsg.Append(Constants.General.MSG_3)
             End If
             sbMsg.Append(Constants.General.TildeSymbol)
-            sbMsg.Append(UTILS_OBJ.GobjFastTrader.UserId)
+            sbMsg.Append(gobjUtilityLoginDetails.UserId)
             sbMsg.Append(Constants.General.TildeSymbol)
-            sbMsg.Append(UTILS_OBJ.GobjFastTrader.LoginKeyValue)
+            sbMsg.Append(gobjUtilityConnParameters.LoginKeyValue)
             sbMsg.Append(Constants.General.TildeSymbol)
             sbMsg.Append(pstrToken)
         End If
@@ -556,7 +556,7 @@ Public Class UserAlertsController
 #End Region
     Public Sub AlertAdded(ByVal plngAlertId As Long)
 
-        SyncLock UTILS_OBJ.GSQLiteConn
+        SyncLock gobjUserAlertConnection
             Dim cmd As SQLiteCommand = Nothing
             Dim da As SQLiteDataAdapter = Nothing
             Dim oDs As New DataSet
@@ -565,7 +565,7 @@ Public Class UserAlertsController
             Dim oAlert As UserAlert = Nothing
             Dim oAlertDetails As UserAlertDetails = Nothing
             Try
-                cmd = UTILS_OBJ.GSQLiteConn.CreateCommand()
+                cmd = gobjUserAlertConnection.CreateCommand()
                 cmd.CommandType = CommandType.Text
 
                 cmd.CommandText = Constants.UserAlertsController.SqliteLoadAlertQuery1 &
@@ -670,7 +670,7 @@ Public Class UserAlertsController
     End Sub
 
     Public Sub AlertEdited(ByVal plngAlertId As Long)
-        SyncLock UTILS_OBJ.GSQLiteConn
+        SyncLock gobjUserAlertConnection
 
             Dim cmd As SQLiteCommand = Nothing
             Dim da As SQLiteDataAdapter = Nothing
@@ -681,7 +681,7 @@ Public Class UserAlertsController
             Dim oAlertDetails As UserAlertDetails = Nothing
 
             Try
-                cmd = UTILS_OBJ.GSQLiteConn.CreateCommand()
+                cmd = gobjUserAlertConnection.CreateCommand()
                 cmd.CommandType = CommandType.Text
                 cmd.CommandText = Constants.UserAlertsController.SqliteEditAlertQuery1 &
                                    plngAlertId &

@@ -48,12 +48,6 @@ Partial Public Class frmListBankTransactions
 
 #Region "P/Invoke"
 
-    Private Declare Function SetFocus Lib "user32" (ByVal hWnd As IntPtr) As IntPtr
-
-    <DllImport("user32.dll", EntryPoint:="SendMessageW")>
-    Private Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal Msg As UInteger, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
-    End Function
-
 #End Region
 
 #Region "Totals"

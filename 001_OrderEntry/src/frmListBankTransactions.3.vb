@@ -23,12 +23,6 @@ Partial Public Class frmListBankTransactions
 
     Private _mirageOrderPresent As Boolean
 
-    Private Declare Function SetFocus Lib "user32" (ByVal p0 As IntPtr) As IntPtr
-
-    <DllImport("user32.dll", EntryPoint:="SendMessageW")>
-    Private Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal Msg As System.UInt32, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
-    End Function
-
     ''' <summary>
     ''' These totals are Shared, so every instance of this form reads and overwrites the same
     ''' values.

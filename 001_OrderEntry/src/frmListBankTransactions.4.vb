@@ -21,12 +21,6 @@ Partial Public Class frmListBankTransactions
     Private 퀡쿿 As String
     Private 퀡퀺 As String
 
-    Private Declare Function SetFocus Lib "user32" (ByVal hWnd As IntPtr) As IntPtr
-
-    <DllImport("user32.dll", EntryPoint:="SendMessageW")>
-    Private Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal msg As UInteger, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
-    End Function
-
     ''' <summary>
     ''' Shows the shared total 퀡큏 after the TOTAL prefix, only when lvwScrips has rows. With no rows
     ''' the label keeps its previous text.

@@ -21,10 +21,6 @@ Partial Public Class frmListBankTransactions
 
     Private Declare Function SetFocusAPI Lib "user32" Alias "SetFocus" (ByVal hwnd As IntPtr) As IntPtr
 
-    <DllImport("user32.dll", EntryPoint:="SendMessageW")>
-    Private Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal wMsg As UInteger, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
-    End Function
-
     ''' <summary>
     ''' Shared fields hold one value for every open instance of this form, so all instances report
     ''' the same totals.

@@ -1,4 +1,4 @@
-Public Class frmMstrScreenConfig
+Partial Public Class frmMstrScreenConfig
     Inherits GUI.cmpForm
 
     'Component overrides dispose to clean up the component list.

@@ -10,7 +10,7 @@ Partial Public Class frmUser
 
     Private objRecordhelper As RecordHelper
     ''' <summary>
-    ''' Set to True by AddUser to mark the form as holding a user that has not been saved yet.
+    ''' Set to True by cmdAddUser_Click to mark the form as holding a user that has not been saved yet.
     ''' </summary>
     Private isNew As Boolean
 
@@ -319,7 +319,7 @@ Partial Public Class frmUser
             Exit Sub
         End Try
         ' This local variable hides the class field of the same name, so the record helper set up
-        ' in AddUser is left untouched.
+        ' in cmdAddUser_Click is left untouched.
         Dim objRecordhelper As RecordHelper = New RecordHelper(response)
 
         ' A zero in the first field shows the message from the third field. Any other value shows
@@ -342,7 +342,7 @@ Partial Public Class frmUser
     ''' A new user starts blocked, with one login and the permission tree disabled, until the record
     ''' is saved.
     ''' </summary>
-    Private Sub AddUser(sender As Object, e As EventArgs)
+    Private Sub cmdAddUser_Click(sender As Object, e As EventArgs) Handles cmdAddUser.Click
         ClearTextBoxes()
         cboBO.SelectedIndex = 0
         Call EnableDisableFields(False)

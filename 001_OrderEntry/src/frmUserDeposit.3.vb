@@ -9,7 +9,7 @@ Imports Utilities
 Imports System.Configuration
 Imports Infrastructure
 Imports System.Windows.Forms
-Imports HTTPRequestHelper.HTTPHelper.ResponseReturned
+Imports HTTPRequestHelper.HTTPHelper
 Imports Constants.UserDepositBean
 Imports Constants.UserBean
 

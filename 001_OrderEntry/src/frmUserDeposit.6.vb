@@ -63,7 +63,7 @@ Partial Public Class frmUserDeposit
     Private m_arrobjLvlNSEEquityCheckbox_VariationMargin() As GUI.cmpCheckbox
 
 #Region "Private Methods"
-    Private Sub setWheelSupport(ByVal txtControl As System.Windows.Forms.TextBox, ByVal intMax As Integer) Handles Me.Closing
+    Private Sub setWheelSupport(ByVal txtControl As System.Windows.Forms.TextBox, ByVal intMax As Integer)
 
         If txtControl.Text.Length > intMax Then
             CommonDialog.MyMessage.Show(GI_MSG_X_MUST_BE_LESS_THAN, My_Text, Text, CommonDialog.CustomDialogIcons.Information)

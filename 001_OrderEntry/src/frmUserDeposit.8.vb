@@ -36,7 +36,7 @@ Partial Public Class frmUserDeposit
     ''' Keeps the box numeric: digits, backspace and at most one ".", with Enter moving focus to the
     ''' next control in tab order.
     ''' </summary>
-    Private Sub EnterAsTab(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.Closing
+    Private Sub EnterAsTab(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
 
         Dim txtCurrent As TextBox
         txtCurrent = CType(sender, TextBox)

@@ -536,4 +536,12 @@ Partial Public Class frmUserSettings
     End Sub
 
 
+    ''' <summary>Which sample a font chosen in the font dialog is applied to.</summary>
+    Private Enum ee
+        ChangeWindow
+        ChangePriceBoard
+        ChangeMarketWatch
+        ChangeAllWindow
+    End Enum
+
 End Class

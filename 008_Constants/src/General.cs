@@ -1216,5 +1216,8 @@ namespace Constants
     {
         public const String MESSAGE_MARKET_WATCH_TEXT = "61";
         public const String MESSAGE_OPEN_INTEREST_TEXT = "70";
+        /// <summary>A contract's market depth (market by price), and a concise index value.</summary>
+        public const String MESSAGE_MARKET_BY_PRICE_TEXT = "60";
+        public const String MESSAGE_Concise_Index = "69";
     }
 }

@@ -15,11 +15,6 @@ Partial Public Class frmUserAlerts
 #End Region
 
 #Region "Declarations"
-    ''' <summary>
-    ''' Listeners must subscribe through AddHandler or a WithEvents field. Raising the event with no
-    ''' subscribers does nothing.
-    ''' </summary>
-    Public Event AlertSaved As AlertSavedEventHandler
     Private mRecordHelper As RecordSplitter.RecordHelper
     Private mHashTable1 As Hashtable
     Private mHashTable2 As Hashtable
@@ -39,11 +34,6 @@ Partial Public Class frmUserAlerts
 #End Region
 
 #Region "Controls"
-    ''' <summary>
-    ''' Holds designer-created components that are not controls. Dispose releases them through this
-    ''' container.
-    ''' </summary>
-    Private components As System.ComponentModel.IContainer
     ''' <summary>
     ''' With WithEvents, Handles clauses follow the field. Assigning a new control here moves its
     ''' event handlers to the new instance, and assigning Nothing detaches them.
@@ -67,7 +57,6 @@ Partial Public Class frmUserAlerts
     Friend WithEvents pnlSecurityAlert As cmpPanel
     Friend WithEvents lblCount As cmpLabel
     Friend WithEvents lblInterval As cmpLabel
-    Friend WithEvents btnSave As cmpButton
     Friend WithEvents btnCancel As cmpButton
     Friend WithEvents lblValidUpTo As cmpLabel
     Friend WithEvents cboUAEXID As cmpCombobox
@@ -100,40 +89,6 @@ Partial Public Class frmUserAlerts
     Friend WithEvents rbnArbitragePercent As cmpRadioButton
     Friend WithEvents rbnArbitrageAmount As cmpRadioButton
     Friend WithEvents chkUALTPChange As cmpCheckbox
-    Friend WithEvents rbnUALTPChangePercent As cmpRadioButton
-    Friend WithEvents rbnUALTPChangeAmount As cmpRadioButton
-    Friend WithEvents txtUALTPChange As cmpTextbox
-    Friend WithEvents cboUALTPChange As cmpCombobox
-    Friend WithEvents chkUAIndexChange As cmpCheckbox
-    Friend WithEvents txtUAIndexChange As cmpTextbox
-    Friend WithEvents cboUAIndexChange As cmpCombobox
-    Friend WithEvents pnlUAIndexChange As cmpPanel
-    Friend WithEvents rbnUAIndexChangePercent As cmpRadioButton
-    Friend WithEvents rbnUAIndexChangeAmount As cmpRadioButton
-    Friend WithEvents txtUASymbol As AutoCompleteTextBox
-    Friend WithEvents txtUASeries As cmpTextbox
-    Friend WithEvents lblUASeries As cmpLabel
-    Friend WithEvents lblUASymbol As cmpLabel
-    Friend WithEvents ctlContractSelector As ContractSelector.ContractSelector
-    Friend WithEvents cboUAIndexName As cmpCombobox
-    Friend WithEvents txtUABSEToken As cmpTextbox
-    Friend WithEvents txtUALastUpdatedAt As cmpTextbox
-    Friend WithEvents txtUAFIELD4 As cmpTextbox
-    Friend WithEvents lblUABSEToken As cmpLabel
-    Friend WithEvents lblUAFIELD4 As cmpLabel
-    Friend WithEvents lblUALastUpdatedAt As cmpLabel
-    Friend WithEvents lblIndexId As cmpLabel
-    Friend WithEvents txtIndexId As cmpTextbox
-    Friend WithEvents chkTradeValue As cmpCheckbox
-    Friend WithEvents txtTradeValue As cmpTextbox
-    Friend WithEvents cboTradeValue As cmpCombobox
-    Friend WithEvents lblRemarks As cmpLabel
-    Friend WithEvents txtUAREMARKS As RichTextBox
-    Friend WithEvents pnlUALTPChange As cmpPanel
-    Friend WithEvents chkArbitrage As cmpCheckbox
-    Friend WithEvents pnlArbitrage As cmpPanel
-    Friend WithEvents txtArbitrage As cmpTextbox
-    Friend WithEvents cboArbitrage As cmpCombobox
 #End Region
 
     ''' <summary>

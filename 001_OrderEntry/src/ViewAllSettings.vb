@@ -19,7 +19,7 @@ Public Class ViewAllSettings
     Private Sub ViewAllSettings_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Errors from opening or filling occur before the Try and go to the caller, not the dialog
         ' below.
-        UserSettings.OpenTable(mConnection, MainForm.currentUser.UserId)
+        UserSettings.OpenTable(mConnection, gobjUtilityLoginDetails.UserId)
         Dim _selectAdapter As New SQLiteDataAdapter("", mConnection)
         Dim _selectDataTable As DataTable = New DataTable
         _selectAdapter.Fill(_selectDataTable)
@@ -98,7 +98,7 @@ Public Class ViewAllSettings
             Next
         Catch ex As Exception
             ' Rows added before the failure stay in the list.
-            MainForm.ShowDialog(Me, ex.Message, MainForm.DialogOkButton, Text, MessageBoxIcon.Exclamation)
+            ShowMessage(Me, ex.Message, gstrMyTitle, Text, MessageBoxIcon.Exclamation)
         End Try
     End Sub
 

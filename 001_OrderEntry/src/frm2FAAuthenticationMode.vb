@@ -40,7 +40,7 @@ Public Class frm2FAAuthenticationMode
         AuthResponse(AUTH_PARAMS.USLOGINID) = "USLOGINID"
         If CmpRadOTP.Checked = False Then
             lstAuthMode = ""
-            Utilities.DisplayMessageDialogBox(Me, "Select OTP option.", "OTP Verification", Text, MessageBoxIcon.Information)
+            ShowMessage(Me, "Select OTP option.", "OTP Verification", Text, MessageBoxIcon.Information)
             CmpRadOTP.Focus()
         Else
             Dim AuthenticationMode As String = ""
@@ -53,10 +53,10 @@ Public Class frm2FAAuthenticationMode
             Try
 
                 Dim strPostData As String = ""
-                lstResponse = Utilities.SendRequestToServer("https://services.example/Utility/RequestUserAuth", AuthResponse, AuthParam, False, Nothing, False, "")
+                lstResponse = GetDataFromServer("https://services.example/Utility/RequestUserAuth", AuthResponse, AuthParam, False, Nothing, False, "")
                 Logger.WriteLog("Auth Response : " & lstResponse)
                 If lstResponse <> "" Then
-                    lstResponse &= Constants.RECORD_SEPARATOR
+                    lstResponse &= Constants.General.RECORD_SEPERATOR
                     Dim AuthenticationResponse As New RecordSplitter.RecordHelper(lstResponse)
                     Dim Status As Integer = AuthenticationResponse.getField(0, 0)
                     Dim MessageResponse As String = AuthenticationResponse.getField(0, 1)
@@ -65,7 +65,7 @@ Public Class frm2FAAuthenticationMode
                     If Status = 1 Then
                         lstResponse = ""
                     End If
-                    Utilities.DisplayMessageDialogBox(Me, MessageResponse, "Two Factor Authentication", Text, MessageBoxIcon.Information)
+                    ShowMessage(Me, MessageResponse, "Two Factor Authentication", Text, MessageBoxIcon.Information)
                 End If
             Catch exp As Exception
                 Logger.WriteLog("Exception in Authentication Response : " & exp.Message)

@@ -199,7 +199,7 @@ Public Class frm2FAOTPChgPwdVerification
         End If
 
         Try
-            Dim REPLY As String = CallWebService(JBOverConstants.Services.OTPVerification, QueryArguForOTPValidationYesCheck, ArguFieldForOTPValidationYesCheck, False, Nothing, False, EMPTY_STRING)
+            Dim REPLY As String = GetDataFromServer(JBOverConstants.Services.OTPVerification, QueryArguForOTPValidationYesCheck, ArguFieldForOTPValidationYesCheck, False, Nothing, False, EMPTY_STRING)
             Dim ReplyArray As New RecordHelper(REPLY)
             ' Both enum values are 0, so this reads the first field of the first record. "A" opens
             ' the password-change dialog modally. Any other status shows the server message,
@@ -210,7 +210,7 @@ Public Class frm2FAOTPChgPwdVerification
                 changepwdform1.tempSessionId = tempSessionId
                 changepwdform1.ShowDialog(Me)
             Else
-                MyMessage.Show(ReplyArray.getField(OTP_RESPONSE.Status, OTP_RESPONSE.MSG), MessageText, Me.Text, CustomDialogIcons.Information)
+                MyMessage.Show(ReplyArray.getField(OTP_RESPONSE.Status, OTP_RESPONSE.MSG), gstrMyTitle, Me.Text, CustomDialogIcons.Information)
                 CmpOTPText.Text = EMPTY_STRING
                 Exit Sub
             End If
@@ -291,7 +291,7 @@ Public Class frm2FAOTPChgPwdVerification
                 ArguFieldForOTPGeneration(2) = CmpOTPText.Text.Trim()
         End Select
 
-        Dim REPLY As String = CallWebService(JBOverConstants.Services.GeneralService, QueryArguForOTPGeneration, ArguFieldForOTPGeneration, False, Nothing, False, EMPTY_STRING)
+        Dim REPLY As String = GetDataFromServer(JBOverConstants.Services.GeneralService, QueryArguForOTPGeneration, ArguFieldForOTPGeneration, False, Nothing, False, EMPTY_STRING)
         Dim ReplyArray As New RecordHelper(REPLY)
         Dim InstanceOTPGen As New frm2FAOTPChgPwdVerification
         ' The reply's third field becomes the session id of a new instance of this form. That

@@ -35,7 +35,7 @@ Public Class frm2FAOTPVerification
         AuthResponse(AUTH_PARAMS.VerificationMode) = "OTP"
         AuthResponse(AUTH_PARAMS.USLOGINID) = "USLOGINID"
         If CmpOTPText.Text = "" Then
-            Utilities.DisplayMessageDialogBox(Me, "Please enter an OTP number", "OTP Authentication", Text, MessageBoxIcon.Information)
+            ShowMessage(Me, "Please enter an OTP number", "OTP Authentication", Text, MessageBoxIcon.Information)
             CmpOTPText.Focus()
         Else
 
@@ -45,8 +45,8 @@ Public Class frm2FAOTPVerification
             AuthParam(OTP_PARAMS.USLOGINID) = UCase(lstUSLOGINID)
 
             Try
-                Dim resp As String = Utilities.SendRequestToServer("https://services.example/Utility/VerifyUserAuth", AuthResponse, AuthParam, False, Nothing, False, "")
-                resp &= Constants.RECORD_SEPARATOR
+                Dim resp As String = GetDataFromServer("https://services.example/Utility/VerifyUserAuth", AuthResponse, AuthParam, False, Nothing, False, "")
+                resp &= Constants.General.RECORD_SEPERATOR
                 Dim OTPResp As New RecordSplitter.RecordHelper(resp)
 
                 Dim status As Integer = OTPResp.getField(0, 0)
@@ -61,7 +61,7 @@ Public Class frm2FAOTPVerification
                 ' Only status 1 keeps the form open for another try. Any other status, and any
                 ' exception, closes it.
                 If status = 1 Then
-                    Utilities.DisplayMessageDialogBox(Me, msg, "OTP Authentication", Text, MessageBoxIcon.Information)
+                    ShowMessage(Me, msg, "OTP Authentication", Text, MessageBoxIcon.Information)
                     CmpOTPText.Focus()
                     CmpOTPText.SelectAll()
                     Return
@@ -94,16 +94,16 @@ Public Class frm2FAOTPVerification
             ' names in ReqOTPResp.
             ReqOTPParam(OTP_RESPONSE.Status) = "OTP"
             ReqOTPParam(OTP_RESPONSE.MSG) = UCase(lstUSLOGINID)
-            resp = Utilities.SendRequestToServer("https://services.example/Utility/RequestUserAuth", ReqOTPResp, ReqOTPParam, False, Nothing, False, "")
+            resp = GetDataFromServer("https://services.example/Utility/RequestUserAuth", ReqOTPResp, ReqOTPParam, False, Nothing, False, "")
             Logger.WriteLog("ResponseOTP : " & resp)
             If resp <> "" Then
-                resp &= Constants.RECORD_SEPARATOR
+                resp &= Constants.General.RECORD_SEPERATOR
                 count = Utilities.OTPResendCount
                 Dim ResOTPResend As New RecordSplitter.RecordHelper(resp)
                 Dim status As Integer = ResOTPResend.getField(0, 0)
                 Dim msg As String = ResOTPResend.getField(0, 1)
                 If status = 0 Then
-                    Utilities.DisplayMessageDialogBox(Me, msg, "OTP Verification", Text, MessageBoxIcon.Information)
+                    ShowMessage(Me, msg, "OTP Verification", Text, MessageBoxIcon.Information)
                     CmpOTPText.Focus()
                     CmpOTPText.SelectAll()
                     Logger.WriteLog("OTP Resend Success : " & count)
@@ -128,7 +128,7 @@ Public Class frm2FAOTPVerification
         Else
             lstUSLOGINKEY = ""
             cmpBtnOTPResend.Enabled = False
-            Utilities.DisplayMessageDialogBox(Me, "Your account will be disabled for the next 48 Hours. Please contact Customer Care.", "OTP Authentication", Text, MessageBoxIcon.Information)
+            ShowMessage(Me, "Your account will be disabled for the next 48 Hours. Please contact Customer Care.", "OTP Authentication", Text, MessageBoxIcon.Information)
             Me.Close()
         End If
 

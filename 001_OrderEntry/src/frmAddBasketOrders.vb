@@ -207,7 +207,7 @@ Public Class frmAddBasketOrders
             ' value.
             Dim ResponseReturnedDelegate As New ResponseReturned(AddressOf FillBasketNamesIn_HashTable)
 
-            pstrSentString = SendHTTPRequest(GetBasketNames, pstrKey, pstrValue, False, ResponseReturnedDelegate, False, String.Empty)
+            pstrSentString = GetDataFromServer(GetBasketNames, pstrKey, pstrValue, False, ResponseReturnedDelegate, False, String.Empty)
 
 
         Catch ex As Exception
@@ -368,7 +368,7 @@ Public Class frmAddBasketOrders
 
                     Dim ResponseReturnedDelegate As New ResponseReturned(AddressOf FillBasketOrderDetail)
 
-                    mstrSentString = SendHTTPRequest(GetBasketOrderDetail, mstrKeys, mstrValues, False, ResponseReturnedDelegate, False, String.Empty)
+                    mstrSentString = GetDataFromServer(GetBasketOrderDetail, mstrKeys, mstrValues, False, ResponseReturnedDelegate, False, String.Empty)
                     ' Saved for slot 41 of the placed order. Changing the combo afterwards does
                     ' not update it until Go is pressed again.
                     mstrBasketOrderNumber = cboBaskets.Text.ToString()
@@ -376,7 +376,7 @@ Public Class frmAddBasketOrders
                 End If
 
             Else
-                ShowMessage(Me, ResourcesMessagesString(ias_NoAmount), SHOW_INFORMATION, Text, MessageBoxIcon.Information)
+                ShowMessage(Me, ResourcesMessagesString(ias_NoAmount), gstrMyTitle, Text, MessageBoxIcon.Information)
             End If
         Catch ex As Exception
             Logger.WriteLog("frmAddBasketOrders::btnGO_Click " & ex.Message)
@@ -391,7 +391,7 @@ Public Class frmAddBasketOrders
                 ' Place Order reads tokens and units from the rows loaded here.
                 lsvDefault.SetMessage(objResponse)
             Else
-                ShowMessage(Me, objResponse.getField(0, 1), SHOW_INFORMATION, Text, MessageBoxIcon.Information)
+                ShowMessage(Me, objResponse.getField(0, 1), gstrMyTitle, Text, MessageBoxIcon.Information)
             End If
 
         Catch ex As Exception
@@ -407,7 +407,7 @@ Public Class frmAddBasketOrders
     Private Sub btnPlaceOrder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPlaceOrder.Click
 
 
-        If (ShowMessage(Me, ResourcesMessagesString(ias_PlaceOrder), SHOW_INFORMATION, Text, MessageBoxButtons.YesNo, MessageBoxIcon.Information) = DialogResult.Yes) Then
+        If (ShowMessage(Me, ResourcesMessagesString(ias_PlaceOrder), gstrMyTitle, Text, MessageBoxButtons.YesNo, MessageBoxIcon.Information) = DialogResult.Yes) Then
 
             Try
                 Dim htScripts As New Dictionary(Of String, BasketOrderInfo)
@@ -429,7 +429,7 @@ Public Class frmAddBasketOrders
                             lobjBOI.lintQty = CType(lsvDefault.GetItemAt(i, lsvDefault.GetColumnIndex(Constants.OrderBean.f_Units)), Integer)
                             ' A zero or negative quantity on any row aborts the order.
                             If lobjBOI.lintQty <= 0 Then
-                                ShowMessage(Me, ResourcesMessagesString(ias_IncorrectQuantity), SHOW_INFORMATION, Text, MessageBoxIcon.Information)
+                                ShowMessage(Me, ResourcesMessagesString(ias_IncorrectQuantity), gstrMyTitle, Text, MessageBoxIcon.Information)
                                 Exit Sub
                             End If
                             htScripts.Add(lstrToken & TokenSeperator, lobjBOI)
@@ -452,12 +452,12 @@ Public Class frmAddBasketOrders
                 If (htScripts.Count > 0 AndAlso ValidateInput(lstrMessage)) Then
                     SendBasketTradeOrders(htScripts)
                 ElseIf (Not String.IsNullOrEmpty(lstrMessage)) Then
-                    ShowMessage(Me, lstrMessage, SHOW_INFORMATION, Text, MessageBoxIcon.Information)
+                    ShowMessage(Me, lstrMessage, gstrMyTitle, Text, MessageBoxIcon.Information)
                 End If
             Catch ex As Exception
                 ' Any exception while collecting or sending shows this message with the exception
                 ' text.
-                ShowMessage(Me, "Order entry disconnected due to : " & ex.Message, SHOW_INFORMATION, Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                ShowMessage(Me, "Order entry disconnected due to : " & ex.Message, gstrMyTitle, Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
 
         End If
@@ -465,16 +465,16 @@ Public Class frmAddBasketOrders
     End Sub
 
     Private Sub MessageforSelectScript()
-        ShowMessage(Me, ResourcesMessagesString(ias_ScriptNotExists), SHOW_INFORMATION, Text, MessageBoxIcon.Information)
+        ShowMessage(Me, ResourcesMessagesString(ias_ScriptNotExists), gstrMyTitle, Text, MessageBoxIcon.Information)
     End Sub
 
     Private Sub ResponseReturned_IOS_BasketTrades(ByVal pstrResult As String)
 
         Dim objResponse As RecordHelper = New RecordHelper(pstrResult)
         If objResponse.getField(0, 0) <> Constants.General.SUCCESS_FLAG Then
-            ShowMessage(Me, objResponse.getField(0, 1), SHOW_INFORMATION, Text, MessageBoxIcon.Information)
+            ShowMessage(Me, objResponse.getField(0, 1), gstrMyTitle, Text, MessageBoxIcon.Information)
         Else
-            ShowMessage(Me, ResourcesMessagesString(ias_Success), SHOW_INFORMATION, Text, MessageBoxIcon.Information)
+            ShowMessage(Me, ResourcesMessagesString(ias_Success), gstrMyTitle, Text, MessageBoxIcon.Information)
         End If
     End Sub
 
@@ -484,7 +484,7 @@ Public Class frmAddBasketOrders
             ' The callback is the form-level delegate set in Form_Load. SetRetainClient does not
             ' look at the server's answer, so the client is remembered even when the basket is
             ' rejected.
-            SendHTTPRequest(PlaceBasketOrders, GetNamesContract(phtScripts.Count, 1), GetValuesContract(phtScripts, 1), False, ResponseReturnedDelegate, False, String.Empty)
+            GetDataFromServer(PlaceBasketOrders, GetNamesContract(phtScripts.Count, 1), GetValuesContract(phtScripts, 1), False, ResponseReturnedDelegate, False, String.Empty)
             SetRetainClient()
         Catch ex As Exception
             Logger.WriteLog("frmAddBasketOrders::SendBasketTradeOrders " & ex.Message)
@@ -736,7 +736,7 @@ Public Class frmAddBasketOrders
 
             Dim ResponseReturnedDelegate As New ResponseReturned(AddressOf FillBasketTrade)
 
-            mstrSentString = SendHTTPRequest(GetBasketTrades, mstrKeys, mstrValues, False, ResponseReturnedDelegate, False, String.Empty)
+            mstrSentString = GetDataFromServer(GetBasketTrades, mstrKeys, mstrValues, False, ResponseReturnedDelegate, False, String.Empty)
 
         Catch ex As Exception
             Logger.WriteLog("frmAddBasketOrders::btnGetSummary_Click " & ex.Message)
@@ -753,7 +753,7 @@ Public Class frmAddBasketOrders
                 lsvTrades.SetMessage(objResponse)
 
             Else
-                ShowMessage(Me, objResponse.getField(0, 1), SHOW_INFORMATION, Text, MessageBoxIcon.Information)
+                ShowMessage(Me, objResponse.getField(0, 1), gstrMyTitle, Text, MessageBoxIcon.Information)
             End If
 
         Catch ex As Exception
@@ -823,7 +823,7 @@ Public Class frmAddBasketOrders
                     lobjFD.ShowDialog()
 
                 Else
-                    ShowMessage(Me, ResourcesMessagesString(ias_SelectBasketOrder), SHOW_INFORMATION, Text, MessageBoxIcon.Information)
+                    ShowMessage(Me, ResourcesMessagesString(ias_SelectBasketOrder), gstrMyTitle, Text, MessageBoxIcon.Information)
                 End If
             Catch ex As Exception
             End Try

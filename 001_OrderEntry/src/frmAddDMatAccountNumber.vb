@@ -70,9 +70,9 @@ Public Class frmAddDMatAccountNumber
         astrParams(enuParamIndex.Operation) = CStr(1)
 
         Try
-            strMsg = CallBoltDataService(REQUESTNAME, _strAllColNames, astrParams, False, Nothing, False, EMPTY_STRING)
+            strMsg = GetDataFromServer(REQUESTNAME, _strAllColNames, astrParams, False, Nothing, False, EMPTY_STRING)
         Catch ex As System.Exception
-            MyMessage.Show(ex.Message, UserMessage, MyText, CustomDialogIcons.Stop)
+            MyMessage.Show(ex.Message, gstrMyTitle, MyText, CustomDialogIcons.Stop)
         End Try
         ' The method stops here on an empty reply, including one left empty because the call threw
         ' and its message was already shown.
@@ -83,7 +83,7 @@ Public Class frmAddDMatAccountNumber
             lstListView.SetMessage(strMsg)
         Else
             strMsg = strMsg.Substring(2)
-            MyMessage.Show(strMsg, UserMessage, MyText, CustomDialogIcons.Stop)
+            MyMessage.Show(strMsg, gstrMyTitle, MyText, CustomDialogIcons.Stop)
         End If
     End Sub
 
@@ -106,7 +106,7 @@ Public Class frmAddDMatAccountNumber
         'On clicking of the Edit button,Firstly  we validate whether we have selected an account or not.
         'then the edit button is brought to the front and the add button is sent to back
         If lstListView.CheckedItems.Count = 0 Then
-            MyMessage.Show(SELECT_ACCOUNT, UserMessage, MyText, CustomDialogIcons.Information)
+            MyMessage.Show(SELECT_ACCOUNT, gstrMyTitle, MyText, CustomDialogIcons.Information)
             Exit Sub
         Else
             grpAdd.Visible = True
@@ -142,25 +142,25 @@ Public Class frmAddDMatAccountNumber
             astrParams(enuParamIndex.Field3) = sbAccCodes.ToString
 
             Try
-                strMsg = CallBoltDataService(REQUESTNAME, _strAllColNames, astrParams, False, Nothing, False, EMPTY_STRING)
+                strMsg = GetDataFromServer(REQUESTNAME, _strAllColNames, astrParams, False, Nothing, False, EMPTY_STRING)
                 objRecordHelper = New RecordSplitter.RecordHelper(strMsg)
             Catch ex As System.Exception
-                MyMessage.Show(ex.Message, UserMessage, MyText, CustomDialogIcons.Stop)
+                MyMessage.Show(ex.Message, gstrMyTitle, MyText, CustomDialogIcons.Stop)
             End Try
             ' objRecordHelper stays Nothing when the call or the reply parsing threw, and that
             ' message has already been shown.
             If objRecordHelper Is Nothing Then Exit Sub
             If objRecordHelper.getField(0, 0) = Constants.General.SUCCESS_FLAG Then
-                MyMessage.Show(fn.큃큌(), UserMessage, MyText, CustomDialogIcons.Information)
+                MyMessage.Show(fn.큃큌(), gstrMyTitle, MyText, CustomDialogIcons.Information)
                 ' The list is reloaded so the deleted rows disappear. The handler ignores sender
                 ' and e, so passing Nothing is accepted.
                 btnRefresh_Click(Nothing, Nothing)
             Else
-                MyMessage.Show(objRecordHelper.getField(0, 1), UserMessage, MyText, CustomDialogIcons.Stop)
+                MyMessage.Show(objRecordHelper.getField(0, 1), gstrMyTitle, MyText, CustomDialogIcons.Stop)
             End If
         Else
             ' No request is sent when nothing is checked.
-            MyMessage.Show(SELECT_ACCOUNTS, UserMessage, MyText, CustomDialogIcons.Information)
+            MyMessage.Show(SELECT_ACCOUNTS, gstrMyTitle, MyText, CustomDialogIcons.Information)
         End If
     End Sub
 
@@ -181,20 +181,20 @@ Public Class frmAddDMatAccountNumber
         ' first checked row at the moment this button is clicked.
         astrParams(enuParamIndex.Field2) = lstListView.CheckedItems(0).SubItems(enuColumns.AccountNumber).Text
         Try
-            strMsg = CallBoltDataService(REQUESTNAME, _strAllColNames, astrParams, False, Nothing, False, EMPTY_STRING)
+            strMsg = GetDataFromServer(REQUESTNAME, _strAllColNames, astrParams, False, Nothing, False, EMPTY_STRING)
             objRecordHelper = New RecordSplitter.RecordHelper(strMsg)
         Catch ex As System.Exception
-            MyMessage.Show(ex.Message, UserMessage, MyText, CustomDialogIcons.Stop)
+            MyMessage.Show(ex.Message, gstrMyTitle, MyText, CustomDialogIcons.Stop)
         End Try
         If objRecordHelper Is Nothing Then Exit Sub
         If objRecordHelper.getField(0, 0) = Constants.General.SUCCESS_FLAG Then
-            MyMessage.Show(EDIT_SUCCESS, UserMessage, MyText, CustomDialogIcons.Information)
+            MyMessage.Show(EDIT_SUCCESS, gstrMyTitle, MyText, CustomDialogIcons.Information)
             grpAdd.Visible = False
             ' The box is cleared so the next add does not start with the old number.
             txtAccountNumber.Text = EMPTY_STRING
             btnRefresh_Click(Nothing, Nothing)
         Else
-            MyMessage.Show(fn.큃큭(), UserMessage, MyText, CustomDialogIcons.Information)
+            MyMessage.Show(fn.큃큭(), gstrMyTitle, MyText, CustomDialogIcons.Information)
         End If
     End Sub
 
@@ -208,19 +208,19 @@ Public Class frmAddDMatAccountNumber
         ' The text is sent as typed, and the designer caps it at 16 characters.
         astrParams(enuParamIndex.Field1) = txtAccountNumber.Text
         Try
-            strMsg = CallBoltDataService(REQUESTNAME, _strAllColNames, astrParams, False, Nothing, False, EMPTY_STRING)
+            strMsg = GetDataFromServer(REQUESTNAME, _strAllColNames, astrParams, False, Nothing, False, EMPTY_STRING)
             objRecordHelper = New RecordSplitter.RecordHelper(strMsg)
         Catch ex As System.Exception
-            MyMessage.Show(ex.Message, UserMessage, MyText, CustomDialogIcons.Stop)
+            MyMessage.Show(ex.Message, gstrMyTitle, MyText, CustomDialogIcons.Stop)
         End Try
         If objRecordHelper Is Nothing Then Exit Sub
         If objRecordHelper.getField(0, 0) = Constants.General.SUCCESS_FLAG Then
-            MyMessage.Show(ADD_SUCCESS, UserMessage, MyText, CustomDialogIcons.Information)
+            MyMessage.Show(ADD_SUCCESS, gstrMyTitle, MyText, CustomDialogIcons.Information)
             grpAdd.Visible = False
             txtAccountNumber.Text = EMPTY_STRING
             btnRefresh_Click(Nothing, Nothing)
         Else
-            MyMessage.Show(objRecordHelper.getField(0, 1), UserMessage, MyText, CustomDialogIcons.Information)
+            MyMessage.Show(objRecordHelper.getField(0, 1), gstrMyTitle, MyText, CustomDialogIcons.Information)
         End If
     End Sub
 #End Region

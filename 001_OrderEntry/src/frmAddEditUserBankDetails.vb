@@ -57,7 +57,7 @@ Public Class frmAddEditUserBankDetails
         Try
             strResponse = objclsGnomeGlobal.CallRemoteService(REQUEST_GET_BANK_DETAILS, lstrMKeys, lstrMValues, False, Nothing, False, INIT)
         Catch ex As Exception
-            MyMessage.Show(ex.Message, objclsGnomeGlobal.XT_APPLICATION, Me.Text, CustomDialogIcons.MG_INFO)
+            MyMessage.Show(ex.Message, gstrMyTitle, Me.Text, CustomDialogIcons.MG_INFO)
         End Try
 
         objRecHelper = New RecordSplitter.RecordHelper(strResponse)
@@ -85,20 +85,20 @@ Public Class frmAddEditUserBankDetails
         Dim lstrValues(9) As String
 
         If ctlBackOfficeId.SubUserBackOfficeId.Trim.Length = 0 Then
-            MyMessage.Show("Id should not be empty", objclsGnomeGlobal.XT_APPLICATION, Me.Text, CustomDialogIcons.MG_INFO)
+            MyMessage.Show("Id should not be empty", gstrMyTitle, Me.Text, CustomDialogIcons.MG_INFO)
         ElseIf txtAccountName.Text.Trim.Length = 0 Then
-            MyMessage.Show("Account Name Cannot be empty", objclsGnomeGlobal.XT_APPLICATION, Me.Text, CustomDialogIcons.MG_INFO)
+            MyMessage.Show("Account Name Cannot be empty", gstrMyTitle, Me.Text, CustomDialogIcons.MG_INFO)
         ElseIf cboBankName.SelectedItem Is Nothing Then
-            MyMessage.Show("Please Select a Bank", objclsGnomeGlobal.XT_APPLICATION, Me.Text, CustomDialogIcons.MG_INFO)
+            MyMessage.Show("Please Select a Bank", gstrMyTitle, Me.Text, CustomDialogIcons.MG_INFO)
         ElseIf txtBranchName.Text.Trim.Length = 0 Then
-            MyMessage.Show("Branch Name Cannot be empty", objclsGnomeGlobal.XT_APPLICATION, Me.Text, CustomDialogIcons.MG_INFO)
+            MyMessage.Show("Branch Name Cannot be empty", gstrMyTitle, Me.Text, CustomDialogIcons.MG_INFO)
         ElseIf cboAccountStatus.SelectedItem Is Nothing Then
-            MyMessage.Show("Please Select an Account Status", objclsGnomeGlobal.XT_APPLICATION, Me.Text, CustomDialogIcons.MG_INFO)
+            MyMessage.Show("Please Select an Account Status", gstrMyTitle, Me.Text, CustomDialogIcons.MG_INFO)
         Else
 
             ' The KeyPress filter does not cover pasted text, so the value is checked again here.
             If Not IsNumeric(txtAccountName.Text.Trim) AndAlso txtAccountName.Text.Trim.Length > 0 Then
-                MyMessage.Show("Accound Number must be numeric", objclsGnomeGlobal.XT_APPLICATION, Me.Text, CustomDialogIcons.MG_INFO)
+                MyMessage.Show("Accound Number must be numeric", gstrMyTitle, Me.Text, CustomDialogIcons.MG_INFO)
                 Return
             End If
 
@@ -133,10 +133,10 @@ Public Class frmAddEditUserBankDetails
                 objRecHelper = New RecordSplitter.RecordHelper(strResponse)
 
                 If objRecHelper.getField(0, 0) <> SUCCESS_FLAG Then
-                    MyMessage.Show(objRecHelper.getField(0, 1), objclsGnomeGlobal.XT_APPLICATION, Me.Text, CustomDialogIcons.MG_INFO)
+                    MyMessage.Show(objRecHelper.getField(0, 1), gstrMyTitle, Me.Text, CustomDialogIcons.MG_INFO)
 
                 Else
-                    MyMessage.Show(objRecHelper.getField(0, 1), objclsGnomeGlobal.XT_APPLICATION, Me.Text, CustomDialogIcons.MG_SUCCESS)
+                    MyMessage.Show(objRecHelper.getField(0, 1), gstrMyTitle, Me.Text, CustomDialogIcons.MG_SUCCESS)
                 End If
             Catch ex As Exception
                 Logger.WriteLog("Error during bank details Insertion")

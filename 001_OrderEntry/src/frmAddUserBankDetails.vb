@@ -34,7 +34,7 @@ Public Class frmAddUserBankDetails
             txtAccountNo.Text = ""
             txtBranchId.Text = ""
         Catch ex As Exception
-            MyMessage.Show(ex.Message, BOLTPlusFields.CoreFields.MyApplicationName, Me.Text, CustomDialogIcons.Exclamation)
+            MyMessage.Show(ex.Message, gstrMyTitle, Me.Text, CustomDialogIcons.Exclamation)
         End Try
 
 
@@ -54,7 +54,7 @@ Public Class frmAddUserBankDetails
             If txtBackOfficeID.Text = SharedConstants.BLANKSTRING _
             OrElse cboBankName.Text = SharedConstants.BLANKSTRING _
             OrElse txtAccountNo.Text = SharedConstants.BLANKSTRING OrElse txtBranchId.Text = SharedConstants.BLANKSTRING Then
-                MyMessage.Show("Please provide the data from the fields in order to Save.", BOLTPlusFields.CoreFields.MyApplicationName, Me.Text, CustomDialogIcons.Warning)
+                MyMessage.Show("Please provide the data from the fields in order to Save.", gstrMyTitle, Me.Text, CustomDialogIcons.Warning)
             Else
 
                 If txtBackOfficeID.Text <> BLANKSTRING Then
@@ -106,7 +106,7 @@ Public Class frmAddUserBankDetails
                 'End of START Ticket 8206
             End If
         Catch ex As Exception
-            MyMessage.Show(ex.Message, BOLTPlusFields.CoreFields.MyApplicationName, Me.Text, CustomDialogIcons.Exclamation)
+            MyMessage.Show(ex.Message, gstrMyTitle, Me.Text, CustomDialogIcons.Exclamation)
         End Try
 
     End Sub

@@ -11,7 +11,7 @@ Public Class frmAddingUsefullLink
         ' Whitespace-only input counts as blank, but the untrimmed text is what gets checked and
         ' saved.
         If txtUrl.Text.Trim.Length = 0 OrElse txtLinkName.Text.Trim.Length = 0 Then
-            CommonDialog.MyMessage.Show(MESSAGE_NAME_AND_URL_CAN_NOT_BE_BLANK, SettingsHelp.MESSSAGE_HEADER_HELP, MESSAGE_OK, CommonDialog.CustomDialogIcons.WARNING)
+            CommonDialog.MyMessage.Show(MESSAGE_NAME_AND_URL_CAN_NOT_BE_BLANK, gstrMyTitle, MESSAGE_OK, CommonDialog.CustomDialogIcons.WARNING)
             Return
         Else
             'Checking Links name is unique or not.
@@ -30,7 +30,7 @@ Public Class frmAddingUsefullLink
                     ' Exact, case-sensitive match on untrimmed text, so "Docs" and "docs " are
                     ' both new names.
                     If strLinkname = singlekey Then
-                        CommonDialog.MyMessage.Show(MESSAGE_LINKNAME_ALREADY_EXIST, SettingsHelp.MESSSAGE_HEADER_HELP, MESSAGE_OK, CommonDialog.CustomDialogIcons.WARNING)
+                        CommonDialog.MyMessage.Show(MESSAGE_LINKNAME_ALREADY_EXIST, gstrMyTitle, MESSAGE_OK, CommonDialog.CustomDialogIcons.WARNING)
                         Exit Sub
                     End If
                 Next

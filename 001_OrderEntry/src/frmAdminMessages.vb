@@ -72,7 +72,7 @@ Public Class frmAdminMessages
                 btnSend.Enabled = False
             End If
         Catch ex As Exception
-            ShowErrorMessage(ApplicationTitle, "Unable to update the send button.", ex)
+            ShowErrorMessage(gstrMyTitle, "Unable to update the send button.", ex)
         End Try
         Me.Cursor = Cursors.Default
     End Sub
@@ -109,18 +109,18 @@ Public Class frmAdminMessages
             ' The parameters are filled before this check, but nothing is sent for an empty
             ' message.
             If txtMessage.Text = EmptyString Then
-                MyMessage.Show(WarningUserIDCannnotSendMsg, ApplicationTitle, Text, CustomDialogIcons.Information)
+                MyMessage.Show(WarningUserIDCannnotSendMsg, gstrMyTitle, Text, CustomDialogIcons.Information)
                 Exit Sub
             Else
                 ' The reply is handled by AddMessageResponse through this callback, so the log
                 ' line is written there and strResponse is not used here.
                 Dim objHTTPHelper As Object = New HTTPHelper.ResponseReturned(AddressOf AddMessageResponse)
-                strResponse = SendHTTPBackOfficeRequest(AlertsConstants.URL_ADD_USER_ALERT_MESSAGE, mstrParameters, mstrValues, False, objHTTPHelper, False, EmptyString)
+                strResponse = GetDataFromServer(AlertsConstants.URL_ADD_USER_ALERT_MESSAGE, mstrParameters, mstrValues, False, objHTTPHelper, False, EmptyString)
             End If
 
         Catch ex As Exception
             Me.Cursor = Cursors.Default
-            ShowErrorMessage(ApplicationTitle, SendAdminMsgFailure, ex)
+            ShowErrorMessage(gstrMyTitle, SendAdminMsgFailure, ex)
         End Try
         Me.Cursor = Cursors.Default
     End Sub
@@ -169,7 +169,7 @@ Public Class frmAdminMessages
             End If
 
         Catch ex As Exception
-            ShowErrorMessage(ApplicationTitle, AdminMsgIDNotSelectedErrorMessage, ex)
+            ShowErrorMessage(gstrMyTitle, AdminMsgIDNotSelectedErrorMessage, ex)
         End Try
         Me.Cursor = Cursors.Default
     End Sub
@@ -192,7 +192,7 @@ Public Class frmAdminMessages
 
             If Not (objSaveFileDialog.ShowDialog() = DialogResult.OK) Then Exit Sub
         Catch ex As Exception
-            ShowErrorMessage(ApplicationTitle, SaveFileErrormessage, ex)
+            ShowErrorMessage(gstrMyTitle, SaveFileErrormessage, ex)
         End Try
 
         Me.Cursor = Cursors.Default
@@ -224,10 +224,10 @@ Public Class frmAdminMessages
                 objStreamW = Nothing
 
                 Me.Cursor = Cursors.Default
-                MyMessage.Show(AdminMessageSuccesFullysaved + strFile, ApplicationTitle, Text, CustomDialogIcons.Information)
+                MyMessage.Show(AdminMessageSuccesFullysaved + strFile, gstrMyTitle, Text, CustomDialogIcons.Information)
             End If
         Catch ex As Exception
-            ShowErrorMessage(ApplicationTitle, SaveFileErrormessage, ex)
+            ShowErrorMessage(gstrMyTitle, SaveFileErrormessage, ex)
         Finally
             If (objStreamW IsNot Nothing) Then objStreamW.Close()
         End Try
@@ -375,7 +375,7 @@ Public Class frmAdminMessages
         ' holds the text to show. A non-numeric status throws from Convert.ToInt16.
         If Convert.ToInt16(Result.getField(0, 0)) > 0 Then
             Me.Cursor = Cursors.Default
-            MyMessage.Show(Result.getField(0, 1), ApplicationTitle, Text, CustomDialogIcons.Warning)
+            MyMessage.Show(Result.getField(0, 1), gstrMyTitle, Text, CustomDialogIcons.Warning)
         Else
             ' txtMessage is read here when the reply arrives, so it must not be cleared before
             ' this callback runs.

@@ -163,7 +163,7 @@ Public Class frmBroker
             Try
                 sRet = OBTradingUi.WpfMain.SendServletMessageAndGetReply(Constants.Brokers.SERVLET_NAME_PREEDIT_BROKERS, arrCol, arrVal, False, Nothing, False, Constants.General.EmptyData)
             Catch ex As Exception
-                MyMessage.Show(ex.Message, OBTradingUi.WpfMain.AppTitle, Text, CustomDialogIcons.icn_Critical_)
+                MyMessage.Show(ex.Message, gstrMyTitle, Text, CustomDialogIcons.icn_Critical_)
             End Try
 
             myRecordHelper = New RecordSplitter.RecordHelper(sRet)
@@ -188,7 +188,7 @@ Public Class frmBroker
 
             If (Not sChk = Constants.General.EmptyData) Then
 
-                MyMessage.Show(sChk, OBTradingUi.WpfMain.AppTitle, Text, CustomDialogIcons.icn_Information_)
+                MyMessage.Show(sChk, gstrMyTitle, Text, CustomDialogIcons.icn_Information_)
                 Exit Sub
 
             End If
@@ -223,15 +223,15 @@ Public Class frmBroker
 
             If (Not sfarURecords(0) = Constants.General.SUCCESS_FLAG) Then
 
-                MyMessage.Show(sfarURecords(1).ToString(), OBTradingUi.WpfMain.AppTitle, Text, CustomDialogIcons.icn_Critical_)
+                MyMessage.Show(sfarURecords(1).ToString(), gstrMyTitle, Text, CustomDialogIcons.icn_Critical_)
                 Exit Sub
 
             End If
 
             If (Me._Id = Constants.General.ADD_MODE) Then
-                MyMessage.Show(Constants.BrokerMessage.ADD_SUCCESS, OBTradingUi.WpfMain.AppTitle, Text, CustomDialogIcons.icn_Information_)
+                MyMessage.Show(Constants.BrokerMessage.ADD_SUCCESS, gstrMyTitle, Text, CustomDialogIcons.icn_Information_)
             Else
-                MyMessage.Show(Constants.BrokerMessage.EDIT_SUCCESS, OBTradingUi.WpfMain.AppTitle, Text, CustomDialogIcons.icn_Information_)
+                MyMessage.Show(Constants.BrokerMessage.EDIT_SUCCESS, gstrMyTitle, Text, CustomDialogIcons.icn_Information_)
             End If
 
             ' Closing triggers FrmBroker_Closing, which refreshes and shows the broker list.

@@ -7,6 +7,12 @@ Imports Infrastructure
 ''' than closed, so one instance is reused.
 ''' </summary>
 Public Class frmBrokerageDetails
+    ''' <summary>The column and box headings, the comma between the errors, and the "not applicable" value of an empty error slot.</summary>
+    Private Const FieldHeaderBrokerage As String = "Brokerage"
+    Private Const FieldHeaderBrokerageValue As String = "Value"
+    Private Const FieldHeaderErrors As String = "Errors"
+    Private Const COMMA_SEPARATOR As String = ", "
+    Private Const qNA As String = "NA"
 
     '************************* Class Level Variables *******************************************
     Public lstrMessage As String

@@ -11,8 +11,8 @@ Public Class frmChangeAuthenticationImage
         Dim saValueArr(2) As String
         Dim strRes As String
         saKeyArr(0) = USERID
-        saValueArr(0) = g_objLoginBackOfficeId.UserLoginId
-        strRes = GetSnapShot(CHANGE_AUTHENTICATION_IMAGE, saKeyArr, saValueArr, False, Nothing, False, "")
+        saValueArr(0) = gobjUtilityLoginDetails.UserLoginId
+        strRes = GetDataFromServer(CHANGE_AUTHENTICATION_IMAGE, saKeyArr, saValueArr, False, Nothing, False, "")
         Dim objHelper As New RecordSplitter.RecordHelper(strRes)
 
         ' Field (0,0) holds the status flag. On failure, field (0,1) holds the server's message,

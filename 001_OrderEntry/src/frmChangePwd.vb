@@ -47,36 +47,36 @@ Public Class frmChangePwd
         If pnlTransPwd.Visible = True Then
 
             If txtOldPwd.Text.Trim.Length = 0 Then
-                Call MyMessage.Show("Please enter Login Password.", g_objMainForm, Me.Text, CustomDialogIcons.IconInformation)
+                Call MyMessage.Show("Please enter Login Password.", gstrMyTitle, Me.Text, CustomDialogIcons.IconInformation)
                 mstrResult = Chr(0)
                 txtOldPwd.Focus()
                 Exit Sub
 
             ElseIf txtNewPwd.Text.Trim.Length = 0 Then
-                Call MyMessage.Show("Please enter new Login Password.", g_objMainForm, Me.Text, CustomDialogIcons.IconWarning)
+                Call MyMessage.Show("Please enter new Login Password.", gstrMyTitle, Me.Text, CustomDialogIcons.IconWarning)
                 mstrResult = Chr(0)
                 txtNewPwd.Focus()
                 Exit Sub
             ElseIf txtConfirmPwd.Text.Trim.Length = 0 Then
-                Call MyMessage.Show("Please confirm new Login Password.", g_objMainForm, Me.Text, CustomDialogIcons.IconInformation)
+                Call MyMessage.Show("Please confirm new Login Password.", gstrMyTitle, Me.Text, CustomDialogIcons.IconInformation)
                 mstrResult = Chr(0)
                 txtConfirmPwd.Focus()
                 Exit Sub
             ElseIf txtOldTransPwd.Text.Trim.Length = 0 Then
-                Call MyMessage.Show("Please enter Trans Password.", g_objMainForm, Me.Text, CustomDialogIcons.IconInformation)
+                Call MyMessage.Show("Please enter Trans Password.", gstrMyTitle, Me.Text, CustomDialogIcons.IconInformation)
                 txtOldTransPwd.Focus()
                 Exit Sub
             ElseIf txtNewTransPwd.Text.Trim.Length = 0 Then
-                Call MyMessage.Show("Please enter new Trans Password.", g_objMainForm, Me.Text, CustomDialogIcons.IconInformation)
+                Call MyMessage.Show("Please enter new Trans Password.", gstrMyTitle, Me.Text, CustomDialogIcons.IconInformation)
                 txtNewTransPwd.Focus()
                 Exit Sub
 
             ElseIf txtConfirmTransPwd.Text.Trim.Length = 0 Then
-                Call MyMessage.Show("Please confirm new Trans Password.", g_objMainForm, Me.Text, CustomDialogIcons.IconInformation)
+                Call MyMessage.Show("Please confirm new Trans Password.", gstrMyTitle, Me.Text, CustomDialogIcons.IconInformation)
                 txtConfirmTransPwd.Focus()
                 Exit Sub
             ElseIf Not (txtNewPwd.Text = txtConfirmPwd.Text) Then
-                Call MyMessage.Show("New Login Password does not match the Confirm Password.", g_objMainForm, Me.Text, CustomDialogIcons.IconWarning)
+                Call MyMessage.Show("New Login Password does not match the Confirm Password.", gstrMyTitle, Me.Text, CustomDialogIcons.IconWarning)
                 mstrResult = Chr(0)
                 txtNewPwd.Clear()
                 txtConfirmPwd.Clear()
@@ -87,7 +87,7 @@ Public Class frmChangePwd
                 ' Trans passwords are matched after trimming, while the login passwords above are
                 ' compared exactly as typed.
                 If Not (txtNewTransPwd.Text.Trim = txtConfirmTransPwd.Text.Trim) Then
-                    Call MyMessage.Show("New Trans Password does not match the Confirm Trans Password.", g_objMainForm, Me.Text, CustomDialogIcons.IconWarning)
+                    Call MyMessage.Show("New Trans Password does not match the Confirm Trans Password.", gstrMyTitle, Me.Text, CustomDialogIcons.IconWarning)
                     mstrResult = Chr(0)
                     Exit Sub
                 End If
@@ -100,7 +100,7 @@ Public Class frmChangePwd
                     arrItemsValue(1) = txtNewTransPwd.Text.ToString()
                     arrItemsValue(2) = txtConfirmTransPwd.Text.ToString()
                     arrItemsValue(3) = ""
-                    strLoginStatus = PostRequest(ChangePassword.SERVLET_NAME_TRANS_PASSWORD, arrItems, arrItemsValue, False, Nothing, False, "")
+                    strLoginStatus = GetDataFromServer(ChangePassword.SERVLET_NAME_TRANS_PASSWORD, arrItems, arrItemsValue, False, Nothing, False, "")
                     ' The reply is split on "|". Field 0 is compared with the success flag and
                     ' field 1 is shown as the error text, so a failure reply must carry at least
                     ' two fields.
@@ -112,7 +112,7 @@ Public Class frmChangePwd
                 ' The trans password is changed before the login password, and nothing here
                 ' reverts it if the login request below fails.
                 If arrLoginStatus(0) <> General.SUCCESS_FLAG Then
-                    Call MyMessage.Show(ERR_PROCESS_CHANGE_TRANS_PASSWORD & arrLoginStatus(1).ToString(), g_objMainForm, Me.Text, CustomDialogIcons.IconWarning)
+                    Call MyMessage.Show(ERR_PROCESS_CHANGE_TRANS_PASSWORD & arrLoginStatus(1).ToString(), gstrMyTitle, Me.Text, CustomDialogIcons.IconWarning)
                     mstrResult = Chr(0)
                 Else
                     Try
@@ -128,7 +128,7 @@ Public Class frmChangePwd
                         arrItemsValue(1) = txtNewPwd.Text.ToString()
                         arrItemsValue(2) = txtConfirmPwd.Text.ToString()
                         arrItemsValue(3) = ChangePassword.MEMBER
-                        strLoginStatus = PostRequest(ChangePassword.SERVLET_NAME_PASSWORD, arrItems, arrItemsValue, False, Nothing, False, "")
+                        strLoginStatus = GetDataFromServer(ChangePassword.SERVLET_NAME_PASSWORD, arrItems, arrItemsValue, False, Nothing, False, "")
                         arrLoginStatus = strLoginStatus.Split("|"c)
                     Catch ex As Exception
                         If (mbIsOpenAsDialog = False) Then
@@ -146,13 +146,13 @@ Public Class frmChangePwd
                         ' If the trans password was already changed, a retry sends only the login
                         ' password.
                         Call ChangedStatus(False)
-                        Call MyMessage.Show(ERR_PROCESS_CHANGE_PASSWORD & arrLoginStatus(1).ToString(), g_objMainForm, Me.Text, CustomDialogIcons.IconWarning)
+                        Call MyMessage.Show(ERR_PROCESS_CHANGE_PASSWORD & arrLoginStatus(1).ToString(), gstrMyTitle, Me.Text, CustomDialogIcons.IconWarning)
                         mstrResult = Chr(0)
                     Else
                         Call ChangedStatus(True)
                         ' The session keeps the trimmed new password.
                         g_strLoginPwd = txtNewPwd.Text.Trim
-                        Call MyMessage.Show(INF_CHANE_PWD_AFTER & intAge.ToString & INF_CHANE_PWD_AFTER_CONCLUSION, g_objMainForm, Me.Text, CustomDialogIcons.IconInformation)
+                        Call MyMessage.Show(INF_CHANE_PWD_AFTER & intAge.ToString & INF_CHANE_PWD_AFTER_CONCLUSION, gstrMyTitle, Me.Text, CustomDialogIcons.IconInformation)
                         mstrResult = Chr(1)
                         System.Windows.Forms.Cursor.Current = Cursors.Default
                         Me.Close()
@@ -166,30 +166,30 @@ Public Class frmChangePwd
             ' Login-only path. Unlike the branch above, the new password must also pass
             ' ValidateChar, and the values may be encrypted.
             If txtOldPwd.Text.Trim.Length = 0 Then
-                Call MyMessage.Show("Please enter Login Password.", g_objMainForm, Me.Text, CustomDialogIcons.IconInformation)
+                Call MyMessage.Show("Please enter Login Password.", gstrMyTitle, Me.Text, CustomDialogIcons.IconInformation)
                 mstrResult = Chr(0)
                 txtOldPwd.Focus()
                 Exit Sub
 
             ElseIf txtNewPwd.Text.Trim.Length = 0 Then
-                Call MyMessage.Show("Please enter new Login Password.", g_objMainForm, Me.Text, CustomDialogIcons.IconWarning)
+                Call MyMessage.Show("Please enter new Login Password.", gstrMyTitle, Me.Text, CustomDialogIcons.IconWarning)
                 mstrResult = Chr(0)
                 txtNewPwd.Focus()
                 Exit Sub
             ElseIf txtConfirmPwd.Text.Trim.Length = 0 Then
-                Call MyMessage.Show("Please confirm new Login Password.", g_objMainForm, Me.Text, CustomDialogIcons.IconInformation)
+                Call MyMessage.Show("Please confirm new Login Password.", gstrMyTitle, Me.Text, CustomDialogIcons.IconInformation)
                 mstrResult = Chr(0)
                 txtConfirmPwd.Focus()
                 Exit Sub
             ElseIf ValidateChar(txtNewPwd.Text.ToString) = False Then
 
-                Call MyMessage.Show(ERR_VALIDATE_PASSWORD, g_objMainForm, Me.Text, CustomDialogIcons.IconWarning)
+                Call MyMessage.Show(ERR_VALIDATE_PASSWORD, gstrMyTitle, Me.Text, CustomDialogIcons.IconWarning)
                 mstrResult = Chr(0)
                 txtNewPwd.Focus()
                 Exit Sub
             Else
                 If Not (txtNewPwd.Text = txtConfirmPwd.Text) Then
-                    Call MyMessage.Show("New Login Password does not match the Confirm Password.", g_objMainForm, Me.Text, CustomDialogIcons.IconWarning)
+                    Call MyMessage.Show("New Login Password does not match the Confirm Password.", gstrMyTitle, Me.Text, CustomDialogIcons.IconWarning)
                     mstrResult = Chr(0)
                     txtNewPwd.Clear()
                     txtConfirmPwd.Clear()
@@ -252,7 +252,7 @@ Public Class frmChangePwd
                         arrItemsValue(3) = ChangePassword.MEMBER
                         arrItems(4) = ChangePassword.securityFlag
                         arrItemsValue(4) = CStr(mIntSecurityFlag)
-                        strLoginStatus = PostRequest(ChangePassword.SERVLET_NAME_PASSWORD, arrItems, arrItemsValue, False, Nothing, False, "")
+                        strLoginStatus = GetDataFromServer(ChangePassword.SERVLET_NAME_PASSWORD, arrItems, arrItemsValue, False, Nothing, False, "")
                         arrLoginStatus = strLoginStatus.Split("|"c)
                     Catch ex As Exception
                         If (mbIsOpenAsDialog = False) Then
@@ -267,13 +267,13 @@ Public Class frmChangePwd
                     Me.Cursor = Cursors.Default
                     If arrLoginStatus(0) <> General.SUCCESS_FLAG Then
                         Call ChangedStatus(False)
-                        Call MyMessage.Show(ERR_PROCESS_CHANGE_PASSWORD & arrLoginStatus(1).ToString(), g_objMainForm, Me.Text, CustomDialogIcons.IconWarning)
+                        Call MyMessage.Show(ERR_PROCESS_CHANGE_PASSWORD & arrLoginStatus(1).ToString(), gstrMyTitle, Me.Text, CustomDialogIcons.IconWarning)
                         mstrResult = Chr(0)
                     Else
                         Call ChangedStatus(True)
 
                         g_strLoginPwd = txtNewPwd.Text.Trim
-                        Call MyMessage.Show(INF_CHANE_PWD_AFTER & intAge.ToString & INF_CHANE_PWD_AFTER_CONCLUSION, g_objMainForm, Me.Text, CustomDialogIcons.IconInformation)
+                        Call MyMessage.Show(INF_CHANE_PWD_AFTER & intAge.ToString & INF_CHANE_PWD_AFTER_CONCLUSION, gstrMyTitle, Me.Text, CustomDialogIcons.IconInformation)
                         mstrResult = Chr(1)
                         System.Windows.Forms.Cursor.Current = Cursors.Default
                         Me.Close()
@@ -335,7 +335,7 @@ Public Class frmChangePwd
             If mbIsOpenAsDialog = True AndAlso mstrResult <> Chr(1) Then
 
                 ' Yes lets the close go on with DialogResult Abort; No keeps the form open.
-                If MyMessage.Show("Are you sure to cancel?", g_objMainForm, Me.Text, CustomDialogButtons.YesNo, CustomDialogIcons.IconConfirm) = CustomDialogResults.No Then
+                If MyMessage.Show("Are you sure to cancel?", gstrMyTitle, Me.Text, CustomDialogButtons.YesNo, CustomDialogIcons.IconConfirm) = CustomDialogResults.No Then
                     e.Cancel = True
                 Else
                     Me.DialogResult = DialogResult.Abort

@@ -32,24 +32,24 @@ Public Class frmChangeTransPwd
         Dim arrValues(5) As String
         ' Fields are checked in tab order, so focus goes to the first empty one.
         If txtOldTransPwd.Text.Trim.Length = 0 Then
-            MyMessage.Show("Please Enter Current Password", MyGlobalMembers.MyMessageBoxCaption, Me.Text, CommonDialog.CustomDialogIcons.Exclamation)
+            MyMessage.Show("Please Enter Current Password", gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Exclamation)
             txtOldTransPwd.Focus()
             Exit Sub
         End If
         If txtNewTransPwd.Text.Trim.Length = 0 Then
-            MyMessage.Show("Please Enter New Password", MyGlobalMembers.MyMessageBoxCaption, Me.Text, CommonDialog.CustomDialogIcons.Exclamation)
+            MyMessage.Show("Please Enter New Password", gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Exclamation)
             txtNewTransPwd.Focus()
             Exit Sub
         End If
         If txtConfirmTransPwd.Text.Trim.Length = 0 Then
-            MyMessage.Show("Please Enter Confirm Password", MyGlobalMembers.MyMessageBoxCaption, Me.Text, CommonDialog.CustomDialogIcons.Exclamation)
+            MyMessage.Show("Please Enter Confirm Password", gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Exclamation)
             txtConfirmTransPwd.Focus()
             Exit Sub
         End If
         ' Checks use trimmed text, but the untrimmed text is sent below, so leading or trailing
         ' spaces reach the server.
         If txtNewTransPwd.Text.Trim <> txtConfirmTransPwd.Text.Trim Then
-            MyMessage.Show("New Password doesn't match with confirm password", MyGlobalMembers.MyMessageBoxCaption, Me.Text, CommonDialog.CustomDialogIcons.Warning)
+            MyMessage.Show("New Password doesn't match with confirm password", gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Warning)
             Exit Sub
         End If
 
@@ -72,10 +72,10 @@ Public Class frmChangeTransPwd
         Me.Cursor = Cursors.Default
 
         If (arrResults(0) = Constants.General.SUCCESS_FLAG) Then
-            MyMessage.Show("Transaction password changed successfully", MyGlobalMembers.MyMessageBoxCaption, Me.Text, CommonDialog.CustomDialogIcons.Exclamation)
+            MyMessage.Show("Transaction password changed successfully", gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Exclamation)
             Me.Close()
         Else
-            MyMessage.Show(arrResults(1).ToString, MyGlobalMembers.MyMessageBoxCaption, Me.Text, CommonDialog.CustomDialogIcons.Warning)
+            MyMessage.Show(arrResults(1).ToString, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Warning)
         End If
     End Sub
 

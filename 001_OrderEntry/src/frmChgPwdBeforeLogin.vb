@@ -66,19 +66,19 @@ Partial Public Class frmChgPwdBeforeLogin
     Private Sub btnSubmit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSubmit.Click
 
         If txtNewPwd.Text.Trim.Length = 0 Then
-            CommonDialog.MyMessage.Show(MessageConst.EMPTY_PASSWORD, MessageTitleLabel, MyBase.Text, CommonDialog.CustomDialogIcons.Information)
+            CommonDialog.MyMessage.Show(MessageConst.EMPTY_PASSWORD, gstrMyTitle, MyBase.Text, CommonDialog.CustomDialogIcons.Information)
             txtNewPwd.Focus()
         ElseIf Not ValidatePasswordChar(txtNewPwd.Text()) Then
-            CommonDialog.MyMessage.Show(MessageConst.INVALID_PASSWORD, MessageTitleLabel, MyBase.Text, CommonDialog.CustomDialogIcons.Cancel)
+            CommonDialog.MyMessage.Show(MessageConst.INVALID_PASSWORD, gstrMyTitle, MyBase.Text, CommonDialog.CustomDialogIcons.Cancel)
             txtNewPwd.Focus()
         ElseIf txtConfirmPwd.Text.Trim.Length = 0 Then
-            CommonDialog.MyMessage.Show(MessageConst.EMPTY_COFIRM_PASSWORD, MessageTitleLabel, MyBase.Text, CommonDialog.CustomDialogIcons.Information)
+            CommonDialog.MyMessage.Show(MessageConst.EMPTY_COFIRM_PASSWORD, gstrMyTitle, MyBase.Text, CommonDialog.CustomDialogIcons.Information)
             txtConfirmPwd.Focus()
         ElseIf Not ValidatePasswordChar(txtConfirmPwd.Text()) Then
-            CommonDialog.MyMessage.Show(MessageConst.INVALID_PASSWORD, MessageTitleLabel, MyBase.Text, CommonDialog.CustomDialogIcons.Cancel)
+            CommonDialog.MyMessage.Show(MessageConst.INVALID_PASSWORD, gstrMyTitle, MyBase.Text, CommonDialog.CustomDialogIcons.Cancel)
             txtConfirmPwd.Focus()
         ElseIf Not txtNewPwd.Text.Trim = txtConfirmPwd.Text.Trim Then
-            CommonDialog.MyMessage.Show(MessageConst.MISMATCH_PASSWORD, MessageTitleLabel, MyBase.Text, CommonDialog.CustomDialogIcons.Cancel)
+            CommonDialog.MyMessage.Show(MessageConst.MISMATCH_PASSWORD, gstrMyTitle, MyBase.Text, CommonDialog.CustomDialogIcons.Cancel)
         Else
             sarValidations(PWD_PARAMETERS.JMCP) = PSEUDO_JMCP
             sarValidations(PWD_PARAMETERS.USLOGINID) = E_USLOGINID
@@ -144,17 +144,17 @@ Partial Public Class frmChgPwdBeforeLogin
             End If
 
             Try
-                strReply = CreateRequestBeforeLogin(SERVLET_NAME_CHG_PASSWORD, sarValidations, sarParameters, False, Nothing, False, String.Empty)
+                strReply = GetDataFromServer(SERVLET_NAME_CHG_PASSWORD, sarValidations, sarParameters, False, Nothing, False, String.Empty)
                 arrResp = strReply.Split("|"c)
                 If arrResp(0) = SUCCESS_FLAG Then
-                    CommonDialog.MyMessage.Show(arrResp(1).ToString(), MessageTitleLabel, MyBase.Text, CommonDialog.CustomDialogIcons.Cancel)
+                    CommonDialog.MyMessage.Show(arrResp(1).ToString(), gstrMyTitle, MyBase.Text, CommonDialog.CustomDialogIcons.Cancel)
                     Cursor.Current = Cursors.Default
 
                     'If frmLogin returns login successful message
                     'then close the Change Password form.
                     Me.Close()
                 Else
-                    CommonDialog.MyMessage.Show(arrResp(3).ToString(), MessageTitleLabel, MyBase.Text, CommonDialog.CustomDialogIcons.Information)
+                    CommonDialog.MyMessage.Show(arrResp(3).ToString(), gstrMyTitle, MyBase.Text, CommonDialog.CustomDialogIcons.Information)
                     'FrmLogin will be again open if password is wrong
                     frmLgn.txtPwd.Text = String.Empty
                     frmLgn.txtNewPwd.Text = String.Empty

@@ -36,13 +36,13 @@ Public Class frmCorporateInfo
 
         Dim intExchangeId As Integer = objMain.objUtilEMS.GetExchangeId(cboExchange)
         If intExchangeId = 0 Then
-            CommonDialog.MyMessage.Show(a.fn.큲퀽(), objMain.MsgTitle, Me.Text, CommonDialog.CustomDialogIcons.cdiError)
+            CommonDialog.MyMessage.Show(a.fn.큲퀽(), gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.cdiError)
             Exit Sub
         ElseIf ctlSymbols.Text.Trim.Length = 0 Then
-            CommonDialog.MyMessage.Show(a.fn.큲큈(), objMain.MsgTitle, Me.Text, CommonDialog.CustomDialogIcons.cdiError)
+            CommonDialog.MyMessage.Show(a.fn.큲큈(), gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.cdiError)
             Exit Sub
         ElseIf cboCorporateAction.Text.Trim.Length = 0 Then
-            CommonDialog.MyMessage.Show(a.fn.큲큘(), objMain.MsgTitle, Me.Text, CommonDialog.CustomDialogIcons.cdiError)
+            CommonDialog.MyMessage.Show(a.fn.큲큘(), gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.cdiError)
             Exit Sub
         End If
 

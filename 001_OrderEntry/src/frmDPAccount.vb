@@ -109,7 +109,7 @@ Public Class frmDPAccount
         Dim v_NoOfRecordFields As Integer
         Dim v_Value_Array As Integer
         Try
-            v_RecordSet = SendRequest(Constants.UserDPBean.URL_LIST_DP, v_KeyArray, v_ValueArray, False, Nothing, False, Langauge_ENGLISH) 'Send the request
+            v_RecordSet = GetDataFromServer(Constants.UserDPBean.URL_LIST_DP, v_KeyArray, v_ValueArray, False, Nothing, False, Langauge_ENGLISH) 'Send the request
             v_RecordHelper = New RecordHelper(v_RecordSet) 'Instantiate the cRecordSplitter
             If v_RecordHelper.getField(0, 0).Equals(Constants.General.SUCCESS_FLAG) Then 'check whether the record set sent is a success
                 ' Row 0 is the header: field 0 is the status flag, field 1 the message and field 2
@@ -126,7 +126,7 @@ Public Class frmDPAccount
 
                 Next v_Value_Array
             Else
-                CommonDialog.MyMessage.Show(v_RecordHelper.getField(0, 1), TITLE_MESSAGE_INFORMATION, 0)
+                CommonDialog.MyMessage.Show(v_RecordHelper.getField(0, 1), gstrMyTitle, 0)
             End If
 
         Catch e As Exception
@@ -196,14 +196,14 @@ Public Class frmDPAccount
             v_KeyArray(1) = Constants.UserBean.f_BackOfficeId
             v_ValueArray(1) = txtBackOfficeId.Text.Trim
 
-            v_RecordSet = SendRequest(Constants.UserDPBean.URL_PRE_EDIT_DP, v_KeyArray, v_ValueArray, False, Nothing, False, Langauge_ENGLISH) 'Send the request
+            v_RecordSet = GetDataFromServer(Constants.UserDPBean.URL_PRE_EDIT_DP, v_KeyArray, v_ValueArray, False, Nothing, False, Langauge_ENGLISH) 'Send the request
             Dim v_RecordHelper As New RecordHelper(v_RecordSet) 'Instantiate the cRecordSplitter
             If v_RecordHelper.getField(0, 0).Equals(Constants.General.SUCCESS_FLAG) Then 'check whether the record set sent is a success
                 txtDPAccountNumber.Text = v_RecordHelper.getField(0, 2).Trim
                 btnAction.Text = ACTION_EDIT
                 SelectDPSystem(v_RecordHelper.getField(0, 3).Trim)
             Else
-                CommonDialog.MyMessage.Show(v_RecordHelper.getField(0, 1), TITLE_MESSAGE_INFORMATION, 0)
+                CommonDialog.MyMessage.Show(v_RecordHelper.getField(0, 1), gstrMyTitle, 0)
                 btnAction.Text = ACTION_ADD
                 txtDPAccountNumber.Text = String.Empty
             End If
@@ -224,7 +224,7 @@ Public Class frmDPAccount
         ' ACTION_EDIT.
         If btnAction.Text.Trim.ToUpper.Equals(ACTION_ADD) Then
             If txtDPAccountNumber.Text.Trim = String.Empty Then
-                CommonDialog.MyMessage.Show("Please enter the DP Account Number.", TITLE_MESSAGE_INFORMATION, 0)
+                CommonDialog.MyMessage.Show("Please enter the DP Account Number.", gstrMyTitle, 0)
                 txtDPAccountNumber.Focus()
                 Return
             End If
@@ -248,15 +248,15 @@ Public Class frmDPAccount
             ' after a caught exception.
             DisableControls()
 
-            Dim v_RecordSet As String = SendRequest(Constants.UserDPBean.URL_EDIT_DP, v_KeyArray, v_ValueArray, False, Nothing, False, Langauge_ENGLISH)  'Send the request
+            Dim v_RecordSet As String = GetDataFromServer(Constants.UserDPBean.URL_EDIT_DP, v_KeyArray, v_ValueArray, False, Nothing, False, Langauge_ENGLISH)  'Send the request
 
             Dim v_RecordHelper As New RecordHelper(v_RecordSet)  'Instantiate the cRecordSplitter
             If v_RecordHelper.getField(0, 0).Equals(Constants.General.SUCCESS_FLAG) Then 'check whether the record set sent is a success
-                If v_RecordHelper.getField(0, 1).Trim.Length > 0 Then CommonDialog.MyMessage.Show(v_RecordHelper.getField(0, 1), TITLE_MESSAGE_INFORMATION, Text, CommonDialog.CustomDialogIcons.Information)
+                If v_RecordHelper.getField(0, 1).Trim.Length > 0 Then CommonDialog.MyMessage.Show(v_RecordHelper.getField(0, 1), gstrMyTitle, Text, CommonDialog.CustomDialogIcons.Information)
                 ' Switches to EDIT so the next save of this account skips the ADD check.
                 btnAction.Text = ACTION_EDIT
             Else
-                CommonDialog.MyMessage.Show(v_RecordHelper.getField(0, 1), TITLE_MESSAGE_INFORMATION, Text, CommonDialog.CustomDialogIcons.Error)
+                CommonDialog.MyMessage.Show(v_RecordHelper.getField(0, 1), gstrMyTitle, Text, CommonDialog.CustomDialogIcons.Error)
             End If
         Catch e As Exception
             Logger.WriteLog(e.Message)

@@ -86,14 +86,14 @@ Public Class frmDepositDetails
             If Convert.ToInt16(lobjRRCalculation.getField(0, 0)) > 0 Then
                 Me.Cursor = Cursors.Default
                 btnTransferDeposit.Enabled = False
-                MyMessage.Show(lobjRRCalculation.getField(0, 1), WorkOrder.APP_NAME, Me.Text, CustomDialogIcons.Information)
+                MyMessage.Show(lobjRRCalculation.getField(0, 1), gstrMyTitle, Me.Text, CustomDialogIcons.Information)
             Else
                 btnTransferDeposit.Enabled = True
                 ctlFreeBalance.SetMessage(lstrReplyMsg)
                 Me.Cursor = Cursors.Default
             End If
         Catch ex As Exception
-            MyMessage.Show(ex.Message, WorkOrder.APP_NAME, Me.Text, CustomDialogIcons.Information)
+            MyMessage.Show(ex.Message, gstrMyTitle, Me.Text, CustomDialogIcons.Information)
         End Try
     End Sub
     ''' <summary>
@@ -122,7 +122,7 @@ Public Class frmDepositDetails
             Dim lobjRRFreeBalance As RecordHelper = New RecordHelper(lstrReplyMsg)
             If Convert.ToInt16(lobjRRFreeBalance.getField(0, 0)) > 0 Then
                 Me.Cursor = Cursors.Default
-                MyMessage.Show(lobjRRFreeBalance.getField(0, 1), WorkOrder.APP_NAME, Me.Text, CustomDialogIcons.Information)
+                MyMessage.Show(lobjRRFreeBalance.getField(0, 1), gstrMyTitle, Me.Text, CustomDialogIcons.Information)
             Else
                 ctlDepositCalculation.SetMessage(lstrReplyMsg)
                 ' Payout and transfer are enabled only for a balance above zero, so a balance of 0
@@ -139,7 +139,7 @@ Public Class frmDepositDetails
                 Me.Cursor = Cursors.Default
             End If
         Catch ex As Exception
-            MyMessage.Show(ex.Message, WorkOrder.APP_NAME, Me.Text, CustomDialogIcons.Information)
+            MyMessage.Show(ex.Message, gstrMyTitle, Me.Text, CustomDialogIcons.Information)
         End Try
     End Sub
 
@@ -152,7 +152,7 @@ Public Class frmDepositDetails
             AddHandler objTransferDeposit.OnTransferComplete, AddressOf HandleOnTransferComplete
             objTransferDeposit.ShowDialog()
         Catch ex As Exception
-            MyMessage.Show(ex.Message, WorkOrder.APP_NAME, Me.Text, CustomDialogIcons.Information)
+            MyMessage.Show(ex.Message, gstrMyTitle, Me.Text, CustomDialogIcons.Information)
         End Try
     End Sub
 
@@ -201,7 +201,7 @@ Public Class frmDepositDetails
             AddHandler objTransferDeposit.OnTransferComplete, AddressOf HandleOnTransferComplete
             objTransferDeposit.ShowDialog()
         Catch ex As Exception
-            MyMessage.Show(ex.Message, WorkOrder.APP_NAME, Me.Text, CustomDialogIcons.Information)
+            MyMessage.Show(ex.Message, gstrMyTitle, Me.Text, CustomDialogIcons.Information)
         End Try
     End Sub
 End Class

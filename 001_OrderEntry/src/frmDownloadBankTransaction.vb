@@ -28,16 +28,16 @@ Public Class frmDownloadBankTransaction
         ' not pass it; a start alone must not be in the future. With neither checked, the request
         ' goes out with both times empty.
         If dtpStartDateTime.Checked = False AndAlso dtpEndDateTime.Checked Then
-            CommonDialog.MyMessage.Show(NO_STARTTIME_GIVEN, CommonFunctions.MESSAGE_CAPTION, Text, CommonDialog.CustomDialogIcons.Information)
+            CommonDialog.MyMessage.Show(NO_STARTTIME_GIVEN, gstrMyTitle, Text, CommonDialog.CustomDialogIcons.Information)
             Exit Sub
         ElseIf dtpStartDateTime.Checked AndAlso dtpEndDateTime.Checked Then
             If dtpStartDateTime.Value.Ticks > dtpEndDateTime.Value.Ticks Then
-                CommonDialog.MyMessage.Show(INVALID_TIME, CommonFunctions.MESSAGE_CAPTION, Text, CommonDialog.CustomDialogIcons.Information)
+                CommonDialog.MyMessage.Show(INVALID_TIME, gstrMyTitle, Text, CommonDialog.CustomDialogIcons.Information)
                 Exit Sub
             End If
         ElseIf dtpStartDateTime.Checked AndAlso dtpEndDateTime.Checked = False Then
             If dtpStartDateTime.Value.Ticks > Now.Ticks Then
-                CommonDialog.MyMessage.Show(INVALID_TIME, CommonFunctions.MESSAGE_CAPTION, Text, CommonDialog.CustomDialogIcons.Information)
+                CommonDialog.MyMessage.Show(INVALID_TIME, gstrMyTitle, Text, CommonDialog.CustomDialogIcons.Information)
                 Exit Sub
             End If
         End If
@@ -85,7 +85,7 @@ Public Class frmDownloadBankTransaction
             If strResponse.Substring(0, 1) = REQUEST_FAILURE Then
                 Cursor = Cursors.Default
                 Dim arrReplyParts() As String = strResponse.Split("|"c)
-                CommonDialog.MyMessage.Show(arrReplyParts(1), CommonFunctions.MESSAGE_CAPTION, Text, CommonDialog.CustomDialogIcons.Error)
+                CommonDialog.MyMessage.Show(arrReplyParts(1), gstrMyTitle, Text, CommonDialog.CustomDialogIcons.Error)
                 Exit Sub
             Else
                 Dim strLine() As String = strResponse.Split("~"c)
@@ -100,7 +100,7 @@ Public Class frmDownloadBankTransaction
 
                 objFile.Close()
                 Cursor = Cursors.Default
-                CommonDialog.MyMessage.Show(BANK_TRANSACTIONS_DOWNLOADED & strBankTransFileName, CommonFunctions.MESSAGE_CAPTION, Text, CommonDialog.CustomDialogIcons.Information)
+                CommonDialog.MyMessage.Show(BANK_TRANSACTIONS_DOWNLOADED & strBankTransFileName, gstrMyTitle, Text, CommonDialog.CustomDialogIcons.Information)
             End If
 
         Catch excp As Exception
@@ -108,7 +108,7 @@ Public Class frmDownloadBankTransaction
             ' Releases the file handle when writing fails part way; lines already written stay in
             ' the file.
             If Not objFile Is Nothing Then objFile.Close()
-            CommonDialog.MyMessage.Show(SomethingWrong & excp.Message, CommonFunctions.MESSAGE_CAPTION, Text, CommonDialog.CustomDialogIcons.[Error])
+            CommonDialog.MyMessage.Show(SomethingWrong & excp.Message, gstrMyTitle, Text, CommonDialog.CustomDialogIcons.[Error])
         End Try
         ' The failure branch resets the cursor itself because Exit Sub skips this line.
         Cursor = Cursors.Default

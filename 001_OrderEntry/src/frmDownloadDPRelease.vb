@@ -96,12 +96,12 @@ Public Class frmDownloadDPRelease
         ' Kiem tra tieu chi can tim
         ' 1. Depository
         If cboDP.Text.Trim.Length = 0 Then
-            CommonDialog.MyMessage.Show(a.fn.퀭퀿(), frmMain, Me.Text, CommonDialog.CustomDialogIcons.Exclamation)
+            CommonDialog.MyMessage.Show(a.fn.퀭퀿(), gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Exclamation)
             Return
         End If
         ' 2. Bank
         If cboBank.Text.Trim.Length = 0 Then
-            CommonDialog.MyMessage.Show(a.fn.퀭큆(), frmMain, Me.Text, CommonDialog.CustomDialogIcons.Exclamation)
+            CommonDialog.MyMessage.Show(a.fn.퀭큆(), gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Exclamation)
             Return
         End If
         ' 3. Check Date ?
@@ -132,7 +132,7 @@ Public Class frmDownloadDPRelease
                 key_values(2) = a.fn.퀈()
             End If
             Me.Cursor = Cursors.WaitCursor
-            Dim data As String = DoGet(a.fn.퀭큳(), key_keys, key_values, False, Nothing, False, a.fn.퀈())
+            Dim data As String = GetDataFromServer(a.fn.퀭큳(), key_keys, key_values, False, Nothing, False, a.fn.퀈())
             Dim myHelper As RecordHelper = New RecordHelper(data)
             If Not myHelper Is Nothing Then
                 If myHelper.getField(0, 0) = Constants.General.SUCCESS_FLAG Then
@@ -170,20 +170,20 @@ Public Class frmDownloadDPRelease
                 Else
                     ' Exit Sub skips the reset after the Try, so the cursor is restored here.
                     Me.Cursor = Cursors.Default
-                    CommonDialog.MyMessage.Show(myHelper.getField(0, 1), frmMain, Me.Text, CommonDialog.CustomDialogIcons.Critical)
+                    CommonDialog.MyMessage.Show(myHelper.getField(0, 1), gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Critical)
                     Exit Sub
                 End If
             End If
             If isExported <> a.fn.퀈() Then
                 Me.Cursor = Cursors.Default
-                CommonDialog.MyMessage.Show(a.fn.퀭큶() + isExported, frmMain, Me.Text, CommonDialog.CustomDialogIcons.Exclamation)
+                CommonDialog.MyMessage.Show(a.fn.퀭큶() + isExported, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Exclamation)
             Else
                 Me.Cursor = Cursors.Default
-                CommonDialog.MyMessage.Show(a.fn.퀭퀹(), frmMain, Me.Text, CommonDialog.CustomDialogIcons.Exclamation)
+                CommonDialog.MyMessage.Show(a.fn.퀭퀹(), gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Exclamation)
             End If
         Catch ex As Exception
             Me.Cursor = Cursors.Default
-            CommonDialog.MyMessage.Show(a.fn.퀭큪() + ex.Message, frmMain, Me.Text, CommonDialog.CustomDialogIcons.Critical)
+            CommonDialog.MyMessage.Show(a.fn.퀭큪() + ex.Message, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Critical)
         End Try
         Me.Cursor = Cursors.Default
     End Sub
@@ -210,7 +210,7 @@ Public Class frmDownloadDPRelease
         Dim key_keys(2) As String 'Các key of send to HTTP server
         Dim key_values(2) As String 'Các giá trị tương ứng với các key
         Try
-            Dim data As String = DoGet(Constants.UserDPBean.URL_LIST_DP, key_keys, key_values, False, Nothing, False, a.fn.퀈())
+            Dim data As String = GetDataFromServer(Constants.UserDPBean.URL_LIST_DP, key_keys, key_values, False, Nothing, False, a.fn.퀈())
             Dim myHeleper As RecordHelper = New RecordHelper(data)
             If myHeleper.getField(0, 0).Equals(Constants.General.SUCCESS_FLAG) Then
                 ' Here the count comes from header field 2. If CInt fails, the catch only logs,
@@ -223,7 +223,7 @@ Public Class frmDownloadDPRelease
                     list_dp.Add(myHeleper.getField(i, 0), myHeleper.getField(i, 1))
                 Next
             Else
-                CommonDialog.MyMessage.Show(myHeleper.getField(0, 1), frmMain, Text, CommonDialog.CustomDialogIcons.Exclamation)
+                CommonDialog.MyMessage.Show(myHeleper.getField(0, 1), gstrMyTitle, Text, CommonDialog.CustomDialogIcons.Exclamation)
             End If
         Catch ex As Exception
             Infrastructure.Logger.WriteLog(a.fn.퀭퀽() + ex.Message)

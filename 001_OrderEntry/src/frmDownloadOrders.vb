@@ -55,12 +55,12 @@ Public Class frmDownloadOrders
             ' Stop before contacting the server if either selection does not resolve to a usable
             ' id.
             If (sExchangeId = String_3 OrElse sMarketID = String_3) Then
-                CommonDialog.MyMessage.Show(String_5, BOLT_PRODUCT_NAME, Me.Text, CommonDialog.CustomDialogIcons.ICONINFORMATION)
+                CommonDialog.MyMessage.Show(String_5, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.ICONINFORMATION)
                 Me.Cursor = Cursors.Default
                 Exit Sub
             End If
 
-            result = SendEMSRequest(String_4, EMSParamName, EMSParamValue, False, Nothing, False, String_2)
+            result = GetDataFromServer(String_4, EMSParamName, EMSParamValue, False, Nothing, False, String_2)
 
             ' The first character of the reply is a status digit, and anything above zero is an
             ' error whose text is the second "|" field. A reply that is empty or starts with a
@@ -68,7 +68,7 @@ Public Class frmDownloadOrders
             If (Convert.ToInt16(result.Substring(0, 1))) > 0 Then
                 Me.Cursor = Cursors.Default
                 strResultMsg = result.Split("|"c)
-                CommonDialog.MyMessage.Show(strResultMsg(1), BOLT_PRODUCT_NAME, Me.Text, CommonDialog.CustomDialogIcons.ICONEXCLAMATION)
+                CommonDialog.MyMessage.Show(strResultMsg(1), gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.ICONEXCLAMATION)
                 Exit Sub
             End If
 
@@ -122,13 +122,13 @@ Public Class frmDownloadOrders
             End If
 
             If bDataToDwnLoad = True Then
-                CommonDialog.MyMessage.Show(String_18 & StatMsg, BOLT_PRODUCT_NAME, Me.Text, CommonDialog.CustomDialogIcons.ICONINFORMATION)
+                CommonDialog.MyMessage.Show(String_18 & StatMsg, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.ICONINFORMATION)
             Else
-                CommonDialog.MyMessage.Show(String_19, BOLT_PRODUCT_NAME, Me.Text, CommonDialog.CustomDialogIcons.ICONINFORMATION)
+                CommonDialog.MyMessage.Show(String_19, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.ICONINFORMATION)
             End If
         Catch ex As Exception
             Me.Cursor = Cursors.Default
-            CommonDialog.MyMessage.Show(String_20 & ex.Message, BOLT_PRODUCT_NAME, Me.Text, CommonDialog.CustomDialogIcons.ICONEXCLAMATION)
+            CommonDialog.MyMessage.Show(String_20 & ex.Message, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.ICONEXCLAMATION)
         End Try
 
         Me.Cursor = Cursors.Default

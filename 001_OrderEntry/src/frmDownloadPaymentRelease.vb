@@ -37,7 +37,7 @@ Public Class frmDownloadPaymentRelease
         Dim csvFilename As String
         Dim pdfFile As System.IO.StreamWriter
         If cboBank.Text.Trim.Length = 0 Then
-            MyMessage.Show(eBankError, ApplicationName, Me.Text, CommonDialog.CustomDialogIcons.Information)
+            MyMessage.Show(eBankError, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Information)
             Exit Sub
         End If
 
@@ -45,7 +45,7 @@ Public Class frmDownloadPaymentRelease
         ' date tag.
         If dtpDateTime.Checked = False Then
             Dim dr As CommonDialog.CustomDialogResults
-            dr = MyMessage.Show(eNoDate, ApplicationName, Me.Text, CommonDialog.CustomDialogButtons.AbortRetryIgnore, CommonDialog.CustomDialogIcons.Question)
+            dr = MyMessage.Show(eNoDate, gstrMyTitle, Me.Text, CommonDialog.CustomDialogButtons.AbortRetryIgnore, CommonDialog.CustomDialogIcons.Question)
 
             Select Case (dr)
                 Case CommonDialog.CustomDialogResults.Abort
@@ -76,7 +76,7 @@ Public Class frmDownloadPaymentRelease
 
 
             '13000|9999|20051120|FUNDS_TRANSFERS    -  سداد   
-            Dim str As String = SendStatusRequest(URLpdt, arrRelevantData, arrRelevantDataTag, False, Nothing, False, mEmpty)
+            Dim str As String = GetDataFromServer(URLpdt, arrRelevantData, arrRelevantDataTag, False, Nothing, False, mEmpty)
 
             Dim records As RecordSplitter.RecordHelper = New RecordSplitter.RecordHelper(str)
 
@@ -120,7 +120,7 @@ Public Class frmDownloadPaymentRelease
                     ' restore it first.
                     Me.Cursor = Cursors.Default
 
-                    MyMessage.Show(records.getField(0, 1), ApplicationName, Me.Text, CommonDialog.CustomDialogIcons.Warning)
+                    MyMessage.Show(records.getField(0, 1), gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Warning)
                     Exit Sub
                 End If
             End If
@@ -129,17 +129,17 @@ Public Class frmDownloadPaymentRelease
             If notification <> mEmpty Then
 
                 Me.Cursor = Cursors.Default
-                MyMessage.Show(eFileSaved & notification, ApplicationName, Me.Text, CommonDialog.CustomDialogIcons.Information)
+                MyMessage.Show(eFileSaved & notification, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Information)
             Else
 
                 Me.Cursor = Cursors.Default
-                MyMessage.Show(CPayCapital, ApplicationName, Me.Text, CommonDialog.CustomDialogIcons.Information)
+                MyMessage.Show(CPayCapital, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Information)
             End If
 
         Catch ex As Exception
 
             Me.Cursor = Cursors.Default
-            MyMessage.Show(CErrorDownloadCapital & ex.Message, ApplicationName, Me.Text, CommonDialog.CustomDialogIcons.Warning)
+            MyMessage.Show(CErrorDownloadCapital & ex.Message, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Warning)
         End Try
 
         Me.Cursor = Cursors.Default
@@ -181,7 +181,7 @@ Public Class frmDownloadPaymentRelease
 
         Try
 
-            Dim dataString As String = SendStatusRequest(Constants.UserDPBean.URL_LIST_DP, excelArrRelevantDataTag, excelArrRelevantData, False, Nothing, False, mEmpty)
+            Dim dataString As String = GetDataFromServer(Constants.UserDPBean.URL_LIST_DP, excelArrRelevantDataTag, excelArrRelevantData, False, Nothing, False, mEmpty)
             Dim records As RecordSplitter.RecordHelper = New RecordSplitter.RecordHelper(dataString)
 
 
@@ -205,7 +205,7 @@ Public Class frmDownloadPaymentRelease
                 Next
             Else
 
-                MyMessage.Show(records.getField(0, 1), ApplicationName, Me.Text, CommonDialog.CustomDialogIcons.Information)
+                MyMessage.Show(records.getField(0, 1), gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Information)
             End If
         Catch ex As Exception
             Logger.WriteLog(CErrorGetDownloadCapital & ex.Message)

@@ -7,7 +7,7 @@ Public Class frmDownloadProductHelp
             System.Diagnostics.Process.Start(MyConst.mdlPublic.gcProductAdminManual)
         Catch exp As Exception
             Me.Cursor = Cursors.Default
-            CommonDialog.MyMessage.Show("Could not perform the request. " & exp.Message, MyMsg.cERROR, Me.Text, CommonDialog.CustomDialogIcons.Error)
+            CommonDialog.MyMessage.Show("Could not perform the request. " & exp.Message, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Error)
         End Try
         Me.Cursor = Cursors.Default
     End Sub
@@ -17,7 +17,7 @@ Public Class frmDownloadProductHelp
             System.Diagnostics.Process.Start(MyConst.mdlPublic.gcProductUserManual)
         Catch exp As Exception
             Me.Cursor = Cursors.Default
-            CommonDialog.MyMessage.Show("Could not perform the request. " & exp.Message, MyMsg.cERROR, Me.Text, CommonDialog.CustomDialogIcons.Error)
+            CommonDialog.MyMessage.Show("Could not perform the request. " & exp.Message, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Error)
         End Try
         Me.Cursor = Cursors.Default
     End Sub

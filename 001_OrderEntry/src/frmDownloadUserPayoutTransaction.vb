@@ -36,19 +36,19 @@ Public Class frmDownloadUserPayoutTransaction
         Dim strSubUserBackOfficeId As String
 
         If dtpStartDateTime.Checked = False AndAlso dtpEndDateTime.Checked = True Then
-            MyMessage.Show(My.Resources.utxndnlwt, ReferenceConnectionHandler.WebResources.ProductTitle, Text, CustomDialogIcons.Information)
+            MyMessage.Show(My.Resources.utxndnlwt, gstrMyTitle, Text, CustomDialogIcons.Information)
             Return
         End If
 
         If dtpStartDateTime.Checked = True AndAlso dtpEndDateTime.Checked = True Then
             ' Equal start and end times are accepted.
             If dtpStartDateTime.Value.Ticks > dtpEndDateTime.Value.Ticks Then
-                MyMessage.Show(My.Resources.utxngrtstartdate, ReferenceConnectionHandler.WebResources.ProductTitle, Text, CustomDialogIcons.Information)
+                MyMessage.Show(My.Resources.utxngrtstartdate, gstrMyTitle, Text, CustomDialogIcons.Information)
                 Return
             End If
         ElseIf dtpStartDateTime.Checked = True AndAlso dtpEndDateTime.Checked = False Then
             If dtpStartDateTime.Value.Ticks > Now.Ticks Then
-                MyMessage.Show(My.Resources.utxngrtstartdate, ReferenceConnectionHandler.WebResources.ProductTitle, Text, CustomDialogIcons.Information)
+                MyMessage.Show(My.Resources.utxngrtstartdate, gstrMyTitle, Text, CustomDialogIcons.Information)
                 Return
             End If
         End If
@@ -113,7 +113,7 @@ Public Class frmDownloadUserPayoutTransaction
                 ' The error text is the second "|" field. A NAK reply with no "|" throws here and
                 ' is reported by the Catch block.
                 strErrorRecord = strDownloadUsers.Split("|"c)
-                MyMessage.Show(strErrorRecord(1), ReferenceConnectionHandler.WebResources.ProductTitle, Text, CustomDialogIcons.Reject)
+                MyMessage.Show(strErrorRecord(1), gstrMyTitle, Text, CustomDialogIcons.Reject)
             Else
                 ' Split records by eol char
                 Dim strupdate() As String = strDownloadUsers.Split("~"c)
@@ -133,7 +133,7 @@ Public Class frmDownloadUserPayoutTransaction
 
                 Me.Cursor = Cursors.Default
                 ' The path shown has no extension.
-                MyMessage.Show(My.Resources.DataDownsucc & strFileNameWithPath, ReferenceConnectionHandler.WebResources.ProductTitle, Text, CustomDialogIcons.Information)
+                MyMessage.Show(My.Resources.DataDownsucc & strFileNameWithPath, gstrMyTitle, Text, CustomDialogIcons.Information)
             End If
         Catch Ex As System.Exception
             Me.Cursor = Cursors.Default
@@ -141,7 +141,7 @@ Public Class frmDownloadUserPayoutTransaction
             If Not objTradeLogFileWriter Is Nothing Then
                 objTradeLogFileWriter.Close()
             End If
-            MyMessage.Show(My.Resources.Problemoccured & Ex.Message, ReferenceConnectionHandler.WebResources.ProductTitle, Text, CustomDialogIcons.Reject)
+            MyMessage.Show(My.Resources.Problemoccured & Ex.Message, gstrMyTitle, Text, CustomDialogIcons.Reject)
         End Try
         Me.Cursor = Cursors.Default
     End Sub

@@ -188,7 +188,7 @@ Public Class frmExchTrdMemLimtMod
         Else
             mStrGetVal(View_Param.VALUES_IN_LAKHS) = strFalse
         End If
-        SendHTTPRequest(ExchTrdMemClrLmt, mStrGetParam, mStrGetVal, False, mClntDataResponse, False, strEmpty)
+        GetDataFromServer(ExchTrdMemClrLmt, mStrGetParam, mStrGetVal, False, mClntDataResponse, False, strEmpty)
     End Sub
 
 
@@ -199,7 +199,7 @@ Public Class frmExchTrdMemLimtMod
             ' in field 1. Otherwise record 5 holds used (field 3) and total (field 4). With fewer
             ' than 6 records the boxes stay blank.
             If CInt(objRecord.getField(0, 0)) > 0 Then
-                MyMessage.Show(objRecord.getField(0, 1), strMessageBoxCaption, Text, CustomDialogIcons.Information)
+                MyMessage.Show(objRecord.getField(0, 1), gstrMyTitle, Text, CustomDialogIcons.Information)
             Else
                 If objRecord.numberOfRecords() >= 6 Then
                     txtUsedLimit.Text = objRecord.getField(5, 3).Trim()
@@ -223,12 +223,12 @@ Public Class frmExchTrdMemLimtMod
         btnNewLimit.Enabled = False
         Try
             If cboClientCode.Text.Length() = 0 Then
-                MyMessage.Show(strPrompClientCode, strMessageBoxCaption, Text, CustomDialogIcons.Warning)
+                MyMessage.Show(strPrompClientCode, gstrMyTitle, Text, CustomDialogIcons.Warning)
                 cboClientCode.Focus()
                 Exit Sub
             End If
             If txtNewLimit.Text.Length() = 0 Then
-                MyMessage.Show(strPromptForNewLimit, strMessageBoxCaption, Text, CustomDialogIcons.Warning)
+                MyMessage.Show(strPromptForNewLimit, gstrMyTitle, Text, CustomDialogIcons.Warning)
                 txtNewLimit.Select()
                 Exit Sub
             End If
@@ -255,7 +255,7 @@ Public Class frmExchTrdMemLimtMod
             mStrSetVal(1) = UCase(cboClientCode.Text.Trim())
             mStrSetVal(3) = strEmpty
             mStrSetVal(2) = strCMEMemberType  ' when set limit click for proj then this value need to change by cash.
-            Dim strData As String = SendHTTPRequest(ExchTrdMemSetCltLimit, mStrSetParam, mStrSetVal, False, Nothing, False, strEmpty)
+            Dim strData As String = GetDataFromServer(ExchTrdMemSetCltLimit, mStrSetParam, mStrSetVal, False, Nothing, False, strEmpty)
             ' For this member type a second request reuses the same arrays, with group 1, strCB
             ' and the member code in slot 5. Only the second reply's message is shown.
             If strCMEMemberType = strPropMemberType Then
@@ -263,12 +263,12 @@ Public Class frmExchTrdMemLimtMod
                 mStrSetVal(2) = strCB
                 mStrSetParam(5) = strMemberCodes
                 mStrSetVal(5) = UCase(cboClientCode.Text.Trim())
-                strData = SendHTTPRequest(ExchTrdMemSetCltLimit, mStrSetParam, mStrSetVal, False, Nothing, False, strEmpty)
+                strData = GetDataFromServer(ExchTrdMemSetCltLimit, mStrSetParam, mStrSetVal, False, Nothing, False, strEmpty)
             End If
 
             Dim objTempRec As New RecordHelper(strData)
             Me.Cursor = Cursors.Default
-            MyMessage.Show(objTempRec.getField(0, 1), strMessageBoxCaption, Text, CustomDialogIcons.Information)
+            MyMessage.Show(objTempRec.getField(0, 1), gstrMyTitle, Text, CustomDialogIcons.Information)
         Catch ex As Exception
 
         Finally

@@ -25,7 +25,7 @@ Public Class frmFeedBack
         ' A message of only spaces counts as empty. The trimmed text is what gets sent.
         If String.IsNullOrEmpty(txtDetails.Text.Trim) = True Then
             txtDetails.Focus()
-            CommonDialog.MyMessage.Show("Please Type Message", MainForm, Me.Text, CommonDialog.CustomDialogIcons.Exclamation)
+            CommonDialog.MyMessage.Show("Please Type Message", gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Exclamation)
             Exit Sub
         End If
         ' infos and value are paired by index; only index 0 is filled.
@@ -33,14 +33,14 @@ Public Class frmFeedBack
         Dim value(0 To 3) As String
         infos(0) = "FeedBack"
         value(0) = txtDetails.Text.Trim
-        Dim result As String = SendHTTPRequest("FeedBack", infos, value, False, Nothing, False, "")
+        Dim result As String = GetDataFromServer("FeedBack", infos, value, False, Nothing, False, "")
 
         Dim Reader As RecordHelper = New RecordHelper(result)
 
         ' Field 0 of row 0 is a status. Above zero shows the error text in field 1, otherwise the
         ' form closes. A non-numeric status makes CInt throw.
         If CInt(Reader.getField(0, 0)) > 0 Then
-            CommonDialog.MyMessage.Show(Reader.getField(0, 1), MainForm, Me.Text, CommonDialog.CustomDialogIcons.Exclamation)
+            CommonDialog.MyMessage.Show(Reader.getField(0, 1), gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Exclamation)
         Else
             Me.Close()
         End If

@@ -43,7 +43,7 @@ Public Class frmGroupUsers
         If mRecordHelper.getField(0, 0) = Constants.General.SUCCESS_FLAG Then
             FillListBoxWithGroups(mRecordHelper, Me.lstGroups, True)
         Else
-            MyMessage.Show("No Groups were found for the SubUsers criteria entered", Comm.ComponentName, Me.Text, CustomDialogIcons.Warning_Small)
+            MyMessage.Show("No Groups were found for the SubUsers criteria entered", gstrMyTitle, Me.Text, CustomDialogIcons.Warning_Small)
             ' The list is cleared so groups from an earlier search cannot be picked after a failed
             ' one.
             lstGroups.Items.Clear()
@@ -60,7 +60,7 @@ Public Class frmGroupUsers
         ' Both the empty box and the placeholder text are refused, so the placeholder can never be
         ' saved as a group name.
         If txtGroup.Text = EMPTY OrElse txtGroup.Text = ENTER_SEARCH_TEXT Then
-            MyMessage.Show("Enter Group name then click the [Create Groups] button.", Comm.ComponentName, Me.Text, CustomDialogIcons.Info_Small)
+            MyMessage.Show("Enter Group name then click the [Create Groups] button.", gstrMyTitle, Me.Text, CustomDialogIcons.Info_Small)
             Exit Sub
         End If
 
@@ -72,13 +72,13 @@ Public Class frmGroupUsers
         mRecordHelper = New RecordSplitter.RecordHelper(istrResult)
         'If SUCCESS results, RecordSplitter rows are returned
         If mRecordHelper.getField(0, 0) = Constants.General.SUCCESS_FLAG Then
-            MyMessage.Show("Group saved successfully.", Comm.ComponentName, Me.Text, CustomDialogIcons.Info_Small)
+            MyMessage.Show("Group saved successfully.", gstrMyTitle, Me.Text, CustomDialogIcons.Info_Small)
             ' After a successful save the box goes back to the placeholder, ready for the next
             ' name.
             txtGroup.Text = ENTER_SEARCH_TEXT
         Else
             ' On failure, field (0,1) of the reply is shown to the user as the reason.
-            MyMessage.Show(mRecordHelper.getField(0, 1), Comm.ComponentName, Me.Text, CustomDialogIcons.Warning_Small)
+            MyMessage.Show(mRecordHelper.getField(0, 1), gstrMyTitle, Me.Text, CustomDialogIcons.Warning_Small)
         End If
         Me.Cursor = Cursors.Default
     End Sub
@@ -97,13 +97,13 @@ Public Class frmGroupUsers
         Dim istrResult As String
 
         If lstGroups.SelectedItems.Count = 0 Then
-            MyMessage.Show("Select a list member before removing.", Comm.ComponentName, Me.Text, CustomDialogIcons.Info_Small)
+            MyMessage.Show("Select a list member before removing.", gstrMyTitle, Me.Text, CustomDialogIcons.Info_Small)
             Exit Sub
         End If
 
         ' A save needs at least one pending add or one pending remove.
         If lstrAddUser.Items.Count = 0 AndAlso lstRemoveSubUsers.Items.Count = 0 Then
-            MyMessage.Show("No SubUsers to add. Remove is not possible.", Comm.ComponentName, Me.Text, CustomDialogIcons.Info_Small)
+            MyMessage.Show("No SubUsers to add. Remove is not possible.", gstrMyTitle, Me.Text, CustomDialogIcons.Info_Small)
             Exit Sub
         End If
 
@@ -151,13 +151,13 @@ Public Class frmGroupUsers
 
             'If SUCCESS results, RecordSplitter rows are returned
             If mRecordHelper.getField(0, 0) = Constants.General.SUCCESS_FLAG Then
-                MyMessage.Show("SubUsers removed successfully.", Comm.ComponentName, Me.Text, CustomDialogIcons.Info_Small)
+                MyMessage.Show("SubUsers removed successfully.", gstrMyTitle, Me.Text, CustomDialogIcons.Info_Small)
                 ' Both pending lists are cleared only on success. On failure they stay filled so
                 ' the same save can be sent again.
                 lstRemoveSubUsers.Items.Clear()
                 lstrAddUser.Items.Clear()
             Else
-                MyMessage.Show("SubUsers could not be saved.", Comm.ComponentName, Me.Text, CustomDialogIcons.Warning_Small)
+                MyMessage.Show("SubUsers could not be saved.", gstrMyTitle, Me.Text, CustomDialogIcons.Warning_Small)
             End If
         Catch Exp As Exception
             Me.Cursor = Cursors.Default
@@ -171,7 +171,7 @@ Public Class frmGroupUsers
         Dim pobjSubUserGroup As Groups
 
         If lstGroups.SelectedItems.Count = 0 Then
-            MyMessage.Show("Select a group to view.", Comm.ComponentName, Me.Text, CustomDialogIcons.Info_Small)
+            MyMessage.Show("Select a group to view.", gstrMyTitle, Me.Text, CustomDialogIcons.Info_Small)
             Exit Sub
         End If
         pobjSubUserGroup = lstGroups.SelectedItems.Item(0)
@@ -222,7 +222,7 @@ Public Class frmGroupUsers
 
         Try
             If lstSubUsers.SelectedItems.Count = 0 Then
-                MyMessage.Show("Select a List to remove.", Comm.ComponentName, Me.Text, CustomDialogIcons.Info_Small)
+                MyMessage.Show("Select a List to remove.", gstrMyTitle, Me.Text, CustomDialogIcons.Info_Small)
                 Exit Sub
             End If
 
@@ -245,7 +245,7 @@ Public Class frmGroupUsers
                     ' On a duplicate the loop stops. Items moved on earlier passes stay moved, and
                     ' the duplicate and any later selected items stay in lstSubUsers.
                     If m_CheckDuplicate = True Then
-                        MyMessage.Show("Item is already in the List.", Comm.ComponentName, Me.Text, CustomDialogIcons.Info_Small)
+                        MyMessage.Show("Item is already in the List.", gstrMyTitle, Me.Text, CustomDialogIcons.Info_Small)
                         Exit Sub
                     End If
 
@@ -272,7 +272,7 @@ Public Class frmGroupUsers
         Dim intCounter As Integer = 0
 
         If lstRemoveSubUsers.SelectedItems.Count = 0 Then
-            MyMessage.Show("Select a list member to remove.", Comm.ComponentName, Me.Text, CustomDialogIcons.Info_Small)
+            MyMessage.Show("Select a list member to remove.", gstrMyTitle, Me.Text, CustomDialogIcons.Info_Small)
             Exit Sub
         End If
 
@@ -286,7 +286,7 @@ Public Class frmGroupUsers
                 'Checking if the item is a duplicate
                 CheckDuplicateSubUsers(m_CurrentSubUserID, lstSubUsers)
                 If m_CheckDuplicate = True Then
-                    MyMessage.Show("Item is already in the List.", Comm.ComponentName, Me.Text, CustomDialogIcons.Info_Small)
+                    MyMessage.Show("Item is already in the List.", gstrMyTitle, Me.Text, CustomDialogIcons.Info_Small)
                     Exit For
                 End If
 
@@ -313,12 +313,12 @@ Public Class frmGroupUsers
         ' unchecked at run time.
         If rbUserFirstName.Checked = False And rbUserLoginID.Checked = False And _
             rbUserBackOfficeId.Checked = False And rbUserOwnerId.Checked = False Then
-            MyMessage.Show("Select a Add Users search option : First Name, Lastname, BackOffice Id, Owner Id or Login Id", Comm.ComponentName, Me.Text, CustomDialogIcons.Info_Small)
+            MyMessage.Show("Select a Add Users search option : First Name, Lastname, BackOffice Id, Owner Id or Login Id", gstrMyTitle, Me.Text, CustomDialogIcons.Info_Small)
             Exit Sub
         End If
 
         If lstGroups.SelectedItems.Count = 0 Then
-            MyMessage.Show("Select a group to add a user.", Comm.ComponentName, Me.Text, CustomDialogIcons.Info_Small)
+            MyMessage.Show("Select a group to add a user.", gstrMyTitle, Me.Text, CustomDialogIcons.Info_Small)
             Exit Sub
         End If
 
@@ -358,7 +358,7 @@ Public Class frmGroupUsers
         If udtRecordHelper.getField(0, 0) = Constants.General.SUCCESS_FLAG Then
             FillListBoxWithGroups(udtRecordHelper, lstUsers, False)
         Else
-            MyMessage.Show("No Groups were found for the SubUsers criteria entered", Comm.ComponentName, Me.Text, CustomDialogIcons.Warning_Small)
+            MyMessage.Show("No Groups were found for the SubUsers criteria entered", gstrMyTitle, Me.Text, CustomDialogIcons.Warning_Small)
             lstUsers.Items.Clear()
         End If
 
@@ -391,7 +391,7 @@ Public Class frmGroupUsers
         Dim intCounter As Integer = 0
 
         If lstUsers.SelectedItems.Count = 0 Then
-            MyMessage.Show("Select a List to add.", Comm.ComponentName, Me.Text, CustomDialogIcons.Info_Small)
+            MyMessage.Show("Select a List to add.", gstrMyTitle, Me.Text, CustomDialogIcons.Info_Small)
             Exit Sub
         End If
 
@@ -408,7 +408,7 @@ Public Class frmGroupUsers
                 'Checking if the item is a duplicate
                 CheckDuplicateSubUsers(pstrSubUserID, lstrAddUser)
                 If m_CheckDuplicate = True Then
-                    MyMessage.Show("Item is already in the List.", Comm.ComponentName, Me.Text, CustomDialogIcons.Info_Small)
+                    MyMessage.Show("Item is already in the List.", gstrMyTitle, Me.Text, CustomDialogIcons.Info_Small)
                     Exit For
                 End If
                 Try
@@ -437,7 +437,7 @@ Public Class frmGroupUsers
         Dim intCounter As Integer = 0
 
         If lstrAddUser.SelectedItems.Count = 0 Then
-            MyMessage.Show("Select a List to add.", Comm.ComponentName, Me.Text, CustomDialogIcons.Info_Small)
+            MyMessage.Show("Select a List to add.", gstrMyTitle, Me.Text, CustomDialogIcons.Info_Small)
             Exit Sub
         End If
 
@@ -452,7 +452,7 @@ Public Class frmGroupUsers
                 m_CurrentSubUserID = pobjRemoveUserGroup.ID
                 CheckDuplicateSubUsers(m_CurrentSubUserID, lstUsers)
                 If m_CheckDuplicate = True Then
-                    MyMessage.Show("Item is already in the List.", Comm.ComponentName, Me.Text, CustomDialogIcons.Info_Small)
+                    MyMessage.Show("Item is already in the List.", gstrMyTitle, Me.Text, CustomDialogIcons.Info_Small)
                     Exit For
                 End If
                 Try

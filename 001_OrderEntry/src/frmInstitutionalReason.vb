@@ -24,7 +24,7 @@ Partial Public Class frmInstitutionalReason
             RaiseEvent Reason(CInt(CType(cboReason.SelectedItem, ComboBoxValues).Id))
             Me.Close()
         Else
-            CommonDialog.MyMessage.Show(Constants.MsgPleaseSelectReason, MessageType.Warning, Me.Text, CType(1, CommonDialog.CustomDialogIcons))
+            CommonDialog.MyMessage.Show(Constants.MsgPleaseSelectReason, gstrMyTitle, Me.Text, CType(1, CommonDialog.CustomDialogIcons))
         End If
     End Sub
 

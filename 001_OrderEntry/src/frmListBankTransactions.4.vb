@@ -363,16 +363,16 @@ Partial Public Class frmListBankTransactions
                         lvwBankScrip.SetModifiedValueToRecord(Constants.Owner, arrRowNo(0), intColSignId, False, True)
                         lvwBankScrip.RefreshRow(arrRowNo(0))
                     Else
-                        ShowMessage(Me, sStrResult, APPLICATION_NAME, MSG_SUMMARY, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        ShowMessage(Me, sStrResult, gstrMyTitle, MSG_SUMMARY, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     End If
                 Else
-                    ShowMessage(Me, Constants.Messages.MSG_NOT_NEGOTIATING, APPLICATION_NAME, MSG_SUMMARY, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    ShowMessage(Me, Constants.Messages.MSG_NOT_NEGOTIATING, gstrMyTitle, MSG_SUMMARY, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If
             Else
-                ShowMessage(Me, Constants.Messages.SELECT_ITEM, APPLICATION_NAME, MSG_SUMMARY, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                ShowMessage(Me, Constants.Messages.SELECT_ITEM, gstrMyTitle, MSG_SUMMARY, MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
         Else
-            ShowMessage(Me, Constants.Messages.MSG_INVALID_COL_HEADER, APPLICATION_NAME, MSG_SUMMARY, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            ShowMessage(Me, Constants.Messages.MSG_INVALID_COL_HEADER, gstrMyTitle, MSG_SUMMARY, MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
 
     End Sub
@@ -427,16 +427,16 @@ Partial Public Class frmListBankTransactions
                         lvwBankScrip.SetModifiedValueToRecord(Constants.Owner, arrRowNo(0), intColSignId, False, True)
                         lvwBankScrip.RefreshRow(arrRowNo(0))
                     Else
-                        ShowMessage(Me, sStrResult, APPLICATION_NAME, MSG_SUMMARY, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        ShowMessage(Me, sStrResult, gstrMyTitle, MSG_SUMMARY, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     End If
                 Else
-                    ShowMessage(Me, Constants.Messages.MSG_NOT_NEGOTIATING, APPLICATION_NAME, MSG_SUMMARY, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    ShowMessage(Me, Constants.Messages.MSG_NOT_NEGOTIATING, gstrMyTitle, MSG_SUMMARY, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If
             Else
-                ShowMessage(Me, Constants.Messages.SELECT_ITEM, APPLICATION_NAME, MSG_SUMMARY, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                ShowMessage(Me, Constants.Messages.SELECT_ITEM, gstrMyTitle, MSG_SUMMARY, MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
         Else
-            ShowMessage(Me, Constants.Messages.MSG_INVALID_COL_HEADER, APPLICATION_NAME, MSG_SUMMARY, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            ShowMessage(Me, Constants.Messages.MSG_INVALID_COL_HEADER, gstrMyTitle, MSG_SUMMARY, MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
 
     End Sub
@@ -491,16 +491,16 @@ Partial Public Class frmListBankTransactions
                         lvwBankScrip.SetModifiedValueToRecord(Constants.Owner, arrRowNo(0), intColSignId, False, True)
                         lvwBankScrip.RefreshRow(arrRowNo(0))
                     Else
-                        ShowMessage(Me, sStrResult, APPLICATION_NAME, MSG_SUMMARY, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        ShowMessage(Me, sStrResult, gstrMyTitle, MSG_SUMMARY, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     End If
                 Else
-                    ShowMessage(Me, Constants.Messages.MSG_NOT_NEGOTIATING, APPLICATION_NAME, MSG_SUMMARY, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    ShowMessage(Me, Constants.Messages.MSG_NOT_NEGOTIATING, gstrMyTitle, MSG_SUMMARY, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If
             Else
-                ShowMessage(Me, Constants.Messages.SELECT_ITEM, APPLICATION_NAME, MSG_SUMMARY, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                ShowMessage(Me, Constants.Messages.SELECT_ITEM, gstrMyTitle, MSG_SUMMARY, MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
         Else
-            ShowMessage(Me, Constants.Messages.MSG_INVALID_COL_HEADER, APPLICATION_NAME, MSG_SUMMARY, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            ShowMessage(Me, Constants.Messages.MSG_INVALID_COL_HEADER, gstrMyTitle, MSG_SUMMARY, MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
 
     End Sub
@@ -534,9 +534,9 @@ Partial Public Class frmListBankTransactions
             intSelectedItemCount = 1
         End If
         If intSelectedItemCount = 0 Then
-            ShowMessage(Me, SEL_ITEM, APPLICATION_NAME, Me.Text, MessageBoxIcon.Information)
+            ShowMessage(Me, SEL_ITEM, gstrMyTitle, Me.Text, MessageBoxIcon.Information)
         ElseIf intSelectedItemCount > 1 Then
-            ShowMessage(Me, SEL_CHCK_BOX, APPLICATION_NAME, Me.Text, MessageBoxIcon.Information)
+            ShowMessage(Me, SEL_CHCK_BOX, gstrMyTitle, Me.Text, MessageBoxIcon.Information)
         Else
             ' Column 퀡큫 must hold text that converts with CLng. Non-blank text that does not
             ' convert throws here.
@@ -546,7 +546,7 @@ Partial Public Class frmListBankTransactions
                 RaiseEvent ResendTransEvent(CLng(lvsi.SubItems(퀡큫).Text.Trim))
                 ListFunds()
             Else
-                ShowMessage(Me, Constants.Messages.INVALID_LOCAL_REF_NO, APPLICATION_NAME, Me.Text, MessageBoxIcon.Information)
+                ShowMessage(Me, Constants.Messages.INVALID_LOCAL_REF_NO, gstrMyTitle, Me.Text, MessageBoxIcon.Information)
             End If
         End If
     End Sub

@@ -136,7 +136,7 @@ Public Class frmListBasket
             strRequestVals(0) = g_clsUserSession.UserId
 
             Dim delResponse As New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf FillBasketNameFromServer)
-            strResult = m_SendRequest(General.UserBasketNameParams, strRequestParams, strRequestVals, False, delResponse, False, Constants.General.EMPTY_STRING)
+            strResult = GetDataFromServer(General.UserBasketNameParams, strRequestParams, strRequestVals, False, delResponse, False, Constants.General.EMPTY_STRING)
         Catch ex As Exception
             Logger.WriteLog(Constants.General.LogOnLoadBasketNames & ex.Message)
         End Try
@@ -190,7 +190,7 @@ Public Class frmListBasket
     End Sub
 
     Private Sub btnNew_Click(sender As Object, e As EventArgs) Handles btnNew.Click
-        If DisplayMessage(Me, Constants.Resource.UserBasketText.Make_SureToCreate, g_cmpMessageBox, Me.Text, MessageBoxButtons.YesNo, MessageBoxIcon.Information) = Windows.Forms.DialogResult.Yes Then
+        If ShowMessage(Me, Constants.Resource.UserBasketText.Make_SureToCreate, gstrMyTitle, Me.Text, MessageBoxButtons.YesNo, MessageBoxIcon.Information) = Windows.Forms.DialogResult.Yes Then
 
             txtNewBasket.Visible = True
             txtNewBasket.Text = Constants.General.EMPTY_STRING
@@ -209,7 +209,7 @@ Public Class frmListBasket
     End Sub
 
     Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
-        If DisplayMessage(Me, Constants.Resource.UserBasketText.Make_SureToNewBasket, g_cmpMessageBox, Me.Text, MessageBoxButtons.YesNo, MessageBoxIcon.Information) = Windows.Forms.DialogResult.Yes Then
+        If ShowMessage(Me, Constants.Resource.UserBasketText.Make_SureToNewBasket, gstrMyTitle, Me.Text, MessageBoxButtons.YesNo, MessageBoxIcon.Information) = Windows.Forms.DialogResult.Yes Then
             txtNewBasket.Visible = False
             txtNewBasket.Text = Constants.General.EMPTY_STRING
             cboUserBaskets.Visible = True
@@ -252,7 +252,7 @@ Public Class frmListBasket
                 strRequestVals(2) = Constants.General.EMPTY_STRING
 
                 ' No callback is passed, so the reply is read from the return value.
-                strResult = m_SendRequest(General.UserBasketListParams, strRequestParams, strRequestVals, False, Nothing, False, Constants.General.EMPTY_STRING)
+                strResult = GetDataFromServer(General.UserBasketListParams, strRequestParams, strRequestVals, False, Nothing, False, Constants.General.EMPTY_STRING)
                 Dim recBasket As New RecordSplitter.RecordHelper(strResult)
 
                 If recBasket.getField(0, 0) = General.RequestSuccess Then
@@ -268,7 +268,7 @@ Public Class frmListBasket
     Private Sub btnAddMultiple_Click(sender As Object, e As EventArgs) Handles btnAddMultiple.Click
         Try
             If shouldShowUserBasket Then
-                If DisplayMessage(Me, Constants.Resource.UserBasketText.Add_AllSymbols, g_cmpMessageBox, Me.Text, MessageBoxButtons.YesNo, MessageBoxIcon.Information) = Windows.Forms.DialogResult.Yes Then
+                If ShowMessage(Me, Constants.Resource.UserBasketText.Add_AllSymbols, gstrMyTitle, Me.Text, MessageBoxButtons.YesNo, MessageBoxIcon.Information) = Windows.Forms.DialogResult.Yes Then
 
                     For i As Integer = 0 To lsvDefault.GetItemCount() - 1
                         ' Duplicates are found by the first column's text and skipped without a
@@ -322,7 +322,7 @@ Public Class frmListBasket
                     lsvUser.RefreshRow(0)
 
                 Else
-                    DisplayMessage(Me, Constants.Resource.UserBasketText.Select_SingleRowToAdd, g_cmpMessageBox, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    ShowMessage(Me, Constants.Resource.UserBasketText.Select_SingleRowToAdd, gstrMyTitle, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If
             Else
                 ShowNoEditMode()
@@ -341,7 +341,7 @@ Public Class frmListBasket
 
                     Dim result6 As DialogResult
 
-                    result6 = DisplayMessage(Me, Constants.Resource.UserBasketText.Remove_SymbolSingle, g_cmpMessageBox, Me.Text, MessageBoxButtons.YesNo, MessageBoxIcon.Information)
+                    result6 = ShowMessage(Me, Constants.Resource.UserBasketText.Remove_SymbolSingle, gstrMyTitle, Me.Text, MessageBoxButtons.YesNo, MessageBoxIcon.Information)
                     If result6 = Windows.Forms.DialogResult.Yes Then
                         lsvUser.DecrementRecordCount()
                         lsvUser.RemoveObjectAt(lsvUser.SelectedItem.Index)
@@ -350,7 +350,7 @@ Public Class frmListBasket
                     End If
 
                 Else
-                    DisplayMessage(Me, Constants.Resource.UserBasketText.SelectSingleRowToRemove, g_cmpMessageBox, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    ShowMessage(Me, Constants.Resource.UserBasketText.SelectSingleRowToRemove, gstrMyTitle, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
 
                 End If
             Else
@@ -365,7 +365,7 @@ Public Class frmListBasket
     Private Sub btnRemoveMltiple_Click(sender As Object, e As EventArgs) Handles btnRemoveMltiple.Click
         Try
             If shouldShowUserBasket Then
-                Dim result5 As DialogResult = DisplayMessage(Me, Constants.Resource.UserBasketText.Remove_SymbolSingle, g_cmpMessageBox, Me.Text, MessageBoxButtons.YesNo, MessageBoxIcon.Information)
+                Dim result5 As DialogResult = ShowMessage(Me, Constants.Resource.UserBasketText.Remove_SymbolSingle, gstrMyTitle, Me.Text, MessageBoxButtons.YesNo, MessageBoxIcon.Information)
 
                 If result5 = Windows.Forms.DialogResult.Yes Then
                     ' Removes every user row, not only the selected one.
@@ -386,7 +386,7 @@ Public Class frmListBasket
     Private Sub BtnDelete_Click(sender As Object, e As EventArgs) Handles btnDelete.Click
         Try
             If cboUserBaskets.SelectedValue IsNot Nothing Then
-                If DisplayMessage(Me, Constants.Resource.UserBasketText.Make_SureDeleteBasket, g_cmpMessageBox, Me.Text, MessageBoxButtons.YesNo, MessageBoxIcon.Information) = Windows.Forms.DialogResult.Yes Then
+                If ShowMessage(Me, Constants.Resource.UserBasketText.Make_SureDeleteBasket, gstrMyTitle, Me.Text, MessageBoxButtons.YesNo, MessageBoxIcon.Information) = Windows.Forms.DialogResult.Yes Then
                     Dim strRequestParams(5) As String
                     Dim strRequestVals(5) As String
                     Dim strResult As String = Nothing
@@ -398,7 +398,7 @@ Public Class frmListBasket
                     strRequestParams(2) = General.UserId
                     strRequestVals(2) = g_clsUserSession.UserId
 
-                    strResult = m_SendRequest(General.DeleteUserBasketParams, strRequestParams, strRequestVals, False, Nothing, False, Constants.General.EMPTY_STRING)
+                    strResult = GetDataFromServer(General.DeleteUserBasketParams, strRequestParams, strRequestVals, False, Nothing, False, Constants.General.EMPTY_STRING)
                     Dim recBasket As New RecordSplitter.RecordHelper(strResult)
 
                     ' On success the list is cleared and the names reloaded, so the deleted basket
@@ -406,13 +406,13 @@ Public Class frmListBasket
                     If recBasket.getField(0, 0) = General.RequestSuccess Then
                         ClearUserBasketList()
                         LoadBasketNames()
-                        DisplayMessage(Me, Constants.Resource.UserBasketText.Basket_DeletedSuccessfully, g_cmpMessageBox, Me.Text, MessageBoxIcon.Information)
+                        ShowMessage(Me, Constants.Resource.UserBasketText.Basket_DeletedSuccessfully, gstrMyTitle, Me.Text, MessageBoxIcon.Information)
                     Else
-                        DisplayMessage(Me, recBasket.getField(0, 1), g_cmpMessageBox, Me.Text, MessageBoxIcon.Information)
+                        ShowMessage(Me, recBasket.getField(0, 1), gstrMyTitle, Me.Text, MessageBoxIcon.Information)
                     End If
                 End If
             Else
-                DisplayMessage(Me, Constants.Resource.UserBasketText.Select_BasketDelete, g_cmpMessageBox, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                ShowMessage(Me, Constants.Resource.UserBasketText.Select_BasketDelete, gstrMyTitle, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
         Catch ex As Exception
             Logger.WriteLog(Constants.General.LogOnDeleteUserBasket & ex.Message)
@@ -443,7 +443,7 @@ Public Class frmListBasket
 
                 End If
             Else
-                DisplayMessage(Me, Constants.Resource.UserBasketText.Select_SingleRowToChange, g_cmpMessageBox, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                ShowMessage(Me, Constants.Resource.UserBasketText.Select_SingleRowToChange, gstrMyTitle, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 nudChangeWeightage.Value = 0
             End If
         Catch ex As Exception
@@ -554,7 +554,7 @@ Public Class frmListBasket
                 strRequestParams(2) = General.UserId
                 strRequestVals(2) = g_clsUserSession.UserId
 
-                strResult = m_SendRequest(General.UserBasketListParams, strRequestParams, strRequestVals, False, Nothing, False, Constants.General.EMPTY_STRING)
+                strResult = GetDataFromServer(General.UserBasketListParams, strRequestParams, strRequestVals, False, Nothing, False, Constants.General.EMPTY_STRING)
                 Dim recBasket As New RecordSplitter.RecordHelper(strResult)
 
                 If recBasket.getField(0, 0) = General.RequestSuccess Then
@@ -576,7 +576,7 @@ Public Class frmListBasket
     End Sub
 
     Private Sub ShowNoEditMode()
-        DisplayMessage(Me, Constants.Resource.UserBasketText.AddUserBasket_BeforeEdit_Mssg, g_cmpMessageBox, Me.Text, MessageBoxIcon.Information)
+        ShowMessage(Me, Constants.Resource.UserBasketText.AddUserBasket_BeforeEdit_Mssg, gstrMyTitle, Me.Text, MessageBoxIcon.Information)
     End Sub
 
     Private Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
@@ -586,24 +586,24 @@ Public Class frmListBasket
             ' This check runs before the empty-list check, which means an empty basket (total 0)
             ' gets the rebalance prompt first.
             If dblSummationOfWeightage < 99.5D OrElse dblSummationOfWeightage > 100 Then
-                If DisplayMessage(Me, Constants.Resource.UserBasketText.Rebalance_Weightage, g_cmpMessageBox, Me.Text, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
+                If ShowMessage(Me, Constants.Resource.UserBasketText.Rebalance_Weightage, gstrMyTitle, Me.Text, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
                     RebalaceTotalWeightage()
                 End If
                 Return
             End If
 
             If Not lsvUser.GetItemCount() > 0 Then
-                DisplayMessage(Me, Constants.Resource.UserBasketText.Add_SymbolsBeforeSave, g_cmpMessageBox, Me.Text, MessageBoxIcon.Information)
+                ShowMessage(Me, Constants.Resource.UserBasketText.Add_SymbolsBeforeSave, gstrMyTitle, Me.Text, MessageBoxIcon.Information)
                 Return
             End If
 
             If txtNewBasket.Visible AndAlso String.IsNullOrEmpty(txtNewBasket.Text) Then
-                DisplayMessage(Me, Constants.Resource.UserBasketText.Enter_BasketName, g_cmpMessageBox, Me.Text, MessageBoxIcon.Information)
+                ShowMessage(Me, Constants.Resource.UserBasketText.Enter_BasketName, gstrMyTitle, Me.Text, MessageBoxIcon.Information)
                 Return
             End If
 
             If txtNewBasket.Visible AndAlso Not IsBasketNameUnique() Then
-                DisplayMessage(Me, Constants.Resource.UserBasketText.BasketName_AlreadyExists, g_cmpMessageBox, Me.Text, MessageBoxIcon.Information)
+                ShowMessage(Me, Constants.Resource.UserBasketText.BasketName_AlreadyExists, gstrMyTitle, Me.Text, MessageBoxIcon.Information)
                 Return
             End If
 
@@ -651,7 +651,7 @@ Public Class frmListBasket
                     intIndex += 1
                 Next
 
-                strResult = m_SendRequest(General.SaveUserBasketParams, strRequestParams, strRequestVals, False, Nothing, False, Constants.General.EMPTY_STRING)
+                strResult = GetDataFromServer(General.SaveUserBasketParams, strRequestParams, strRequestVals, False, Nothing, False, Constants.General.EMPTY_STRING)
                 recBasket = New RecordSplitter.RecordHelper(strResult)
 
                 ' On success the names are reloaded and the form returns to select mode. On
@@ -660,7 +660,7 @@ Public Class frmListBasket
                     LoadBasketNames()
                     ResetToSelectMode()
                 Else
-                    DisplayMessage(Me, recBasket.getField(0, 1), g_cmpMessageBox, Me.Text, MessageBoxIcon.Information)
+                    ShowMessage(Me, recBasket.getField(0, 1), gstrMyTitle, Me.Text, MessageBoxIcon.Information)
                 End If
             End If
         Catch ex As Exception
@@ -752,13 +752,13 @@ Public Class frmListBasket
 
                         lsvUser.RefreshRow(0)
                     Else
-                        DisplayMessage(Me, Constants.Resource.UserBasketText.Invalid_Script, g_cmpMessageBox, Me.Text, MessageBoxIcon.Information)
+                        ShowMessage(Me, Constants.Resource.UserBasketText.Invalid_Script, gstrMyTitle, Me.Text, MessageBoxIcon.Information)
                     End If
 
 
                     nudAddScriptWeightage.Value = 0
                 Else
-                    DisplayMessage(Me, Constants.Resource.UserBasketText.Weightage_CantBeZero, g_cmpMessageBox, Me.Text, MessageBoxIcon.Information)
+                    ShowMessage(Me, Constants.Resource.UserBasketText.Weightage_CantBeZero, gstrMyTitle, Me.Text, MessageBoxIcon.Information)
                 End If
             Else
                 ShowNoEditMode()

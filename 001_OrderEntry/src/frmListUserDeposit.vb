@@ -65,7 +65,7 @@ Partial Public Class frmListUserDeposit
         If BackOfficeId.Trim.Length > 0 Then
             DisplayData()
         Else
-            MyMessage.Show(a.fn.큵퀙(), ShowCollection.LoadType, Me.Text, CustomDialogIcons.Exclamation)
+            MyMessage.Show(a.fn.큵퀙(), gstrMyTitle, Me.Text, CustomDialogIcons.Exclamation)
 
         End If
 
@@ -145,10 +145,10 @@ Partial Public Class frmListUserDeposit
 
         Try
 
-            strResponse = HttpSend(Constants.UserDepositBean.SERVLET_NAME_LIST_USER_DEPOSIT, ParamList, Values, False, Nothing, False, a.fn.퀈())
+            strResponse = GetDataFromServer(Constants.UserDepositBean.SERVLET_NAME_LIST_USER_DEPOSIT, ParamList, Values, False, Nothing, False, a.fn.퀈())
 
         Catch ex As Exception
-            MyMessage.Show(ex.Message, ShowCollection.LoadType, Me.Text, CustomDialogIcons.Exclamation)
+            MyMessage.Show(ex.Message, gstrMyTitle, Me.Text, CustomDialogIcons.Exclamation)
 
         End Try
 
@@ -182,14 +182,14 @@ Partial Public Class frmListUserDeposit
 
                 End If
             Else
-                MyMessage.Show(objRecordHelper.getField(0, 1), ShowCollection.LoadType, Me.Text, CustomDialogIcons.Exclamation)
+                MyMessage.Show(objRecordHelper.getField(0, 1), gstrMyTitle, Me.Text, CustomDialogIcons.Exclamation)
             End If
             Cursor = Cursors.Default
             ctlInheritedList.Focus()
 
 
         Catch ex As Exception
-            MyMessage.Show(ex.Message, ShowCollection.LoadType, Me.Text, CustomDialogIcons.Exclamation)
+            MyMessage.Show(ex.Message, gstrMyTitle, Me.Text, CustomDialogIcons.Exclamation)
         End Try
 
     End Sub
@@ -308,7 +308,7 @@ Partial Public Class frmListUserDeposit
             AddHandler userDepositForm.ConsurnedUser, AddressOf ConsurnedUserHandler
             userDepositForm.Show()
         Else
-            MyMessage.Show(a.fn.큵퀽(), ShowCollection.LoadType, Me.Text, CustomDialogIcons.Exclamation)
+            MyMessage.Show(a.fn.큵퀽(), gstrMyTitle, Me.Text, CustomDialogIcons.Exclamation)
 
         End If
     End Sub

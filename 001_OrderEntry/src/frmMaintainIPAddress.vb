@@ -68,7 +68,7 @@ Public Class frmMaintainIPAddress
         arrFieldNames(14) = IPAddressBean.f_RowState
         If m_IPAddressId > 0 Then
             arrQSValues(0) = m_IPAddressId
-            QueryString = createQueryString(UserConstants.URL_PRE_EDIT_I_P_ADDRESS, arrTagNames, arrQSValues, False, Nothing, False, "0")
+            QueryString = GetDataFromServer(UserConstants.URL_PRE_EDIT_I_P_ADDRESS, arrTagNames, arrQSValues, False, Nothing, False, "0")
             m_RecIPAddress = New RecordHelper(QueryString)
             ' Row 0 carries the server status: field 0 is "0" on success, and field 1 holds the
             ' error text. Row 1 holds the record.
@@ -154,9 +154,9 @@ Public Class frmMaintainIPAddress
                 End If
                 ' Edit versus add is decided by Id, not by whether a record was loaded.
                 If m_IPAddressId > 0 Then
-                    QueryString = createQueryString(UserConstants.URL_EDIT_I_P_ADDRESS, arrFieldNames, arrValues, False, Nothing, False, "0")
+                    QueryString = GetDataFromServer(UserConstants.URL_EDIT_I_P_ADDRESS, arrFieldNames, arrValues, False, Nothing, False, "0")
                 Else
-                    QueryString = createQueryString(UserConstants.URL_ADD_I_P_ADDRESS, arrFieldNames, arrValues, False, Nothing, False, "0")
+                    QueryString = GetDataFromServer(UserConstants.URL_ADD_I_P_ADDRESS, arrFieldNames, arrValues, False, Nothing, False, "0")
                 End If
 
                 Dim m_RecEditIPAddress As New RecordHelper(QueryString)

@@ -721,7 +721,7 @@ Public Class frmMasters
             If ln = True Then
                 ' The limit is checked after any window with the same id is closed, so reopening a
                 ' watch does not count against the limit. See chkForMarketWatchRestriction.
-                If chkForMarketWatchRestriction() = True Then Call MyMessage.Show(a.fn.퀰퀗() & CStr(modGlobal.NwMarketWatchNo) & a.fn.큸퀒(), modGlobal.MessageLoginDetails, Text, CustomDialogIcons.Information) : Exit Sub
+                If chkForMarketWatchRestriction() = True Then Call MyMessage.Show(a.fn.퀰퀗() & CStr(modGlobal.NwMarketWatchNo) & a.fn.큸퀒(), gstrMyTitle, Text, CustomDialogIcons.Information) : Exit Sub
                 mfrmMultiLegMW_1 = New frmMultiLegMW_1
                 mfrmMultiLegMW_1.MarketWatchId = pintNewMarketwatchId
                 mfrmMultiLegMW_1.Text = pstrNewMarketName
@@ -1022,7 +1022,7 @@ Public Class frmMasters
         ' moves to the selector.
         If ctlBackOffice.SubUserLoginId = a.fn.퀈() Then
 
-            MyMessage.Show(a.fn.큸퀛(), modGlobal.MessageLoginDetails, Me.Text, CustomDialogIcons.Information)
+            MyMessage.Show(a.fn.큸퀛(), gstrMyTitle, Me.Text, CustomDialogIcons.Information)
             ctlBackOffice.Focus()
 
         Else

@@ -6,6 +6,9 @@ Imports CommonDialog
 
 Public Class frmMessages
     Inherits GUI.cmpForm
+    ''' <summary>The log keeps the last MaxLineCount messages, one a line.</summary>
+    Private Const MaxLineCount As Integer = 1000
+    Private Const BroadCastSeparator As String = vbCrLf
 
     Private mFontBold As Font
 
@@ -25,7 +28,7 @@ Public Class frmMessages
         mFontBold = New Font(Font, FontStyle.Bold)
         Opacity = 0.5
         ' Replaces the designer's MaxLineCount of 0 with the shared limit.
-        ctlMessages.MaxLineCount = DomainCollection.MaxLineCount
+        ctlMessages.MaxLineCount = MaxLineCount
     End Sub
 
     ''' <summary>
@@ -46,7 +49,7 @@ Public Class frmMessages
             End If
 
             sMsgFormatted = GetFormattedBroadCastMsg(pstrMessage)
-            ctlMessages.AddLineToRichTextBox(sMsgFormatted & DomainCollection.BroadCastSeparator)
+            ctlMessages.AddLineToRichTextBox(sMsgFormatted & BroadCastSeparator)
         End SyncLock
 
     End Sub
@@ -68,8 +71,8 @@ Public Class frmMessages
         sExchangeCode = RecordHelper.getField(0, MessageStruct.Exchange)
         sSegment = RecordHelper.getField(0, MessageStruct.Segment)
 
-        sExchangeCode = DomainCollection.Environ.GetExchangeString(sExchangeCode)
-        sSegment = DomainCollection.Environ.GetMarketString(sSegment)
+        sExchangeCode = gobjUtilityEMS.GetExchangeString(sExchangeCode)
+        sSegment = gobjUtilityEMS.GetMarketString(sSegment)
 
 
         sbMsg.Append("[")
@@ -116,7 +119,7 @@ Public Class frmMessages
                 ' The text is always written as plain lines, even when an .rtf name is chosen.
                 System.IO.File.WriteAllLines(strFile, ctlMessages.Lines)
                 Me.Cursor = Cursors.Default
-                MyMessage.Show("File Successfully Saved To Path " & strFile, DomainCollection.MsgStr, Me.Text, CommonDialog.CustomDialogIcons.Information)
+                MyMessage.Show("File Successfully Saved To Path " & strFile, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Information)
 
                 Me.Cursor = Cursors.WaitCursor
                 ' The extension is taken from the last three characters, case-insensitive;
@@ -125,20 +128,20 @@ Public Class frmMessages
                     Try
                         ' If opening minimized throws, the file is opened again in a normal
                         ' window.
-                        Shell(Chr(Ordinals.Quote) & strFile, AppWinStyle.MinimizedFocus)
+                        Shell(Chr(34) & strFile, AppWinStyle.MinimizedFocus)
 
                     Catch exp As Exception
-                        Shell(Chr(Ordinals.Quote) & strFile, AppWinStyle.NormalFocus)
+                        Shell(Chr(34) & strFile, AppWinStyle.NormalFocus)
                     End Try
                 ElseIf Mid(strFile, strFile.Length - 2, 3).ToUpper = "TXT".ToUpper Then
-                    Shell(Chr(Ordinals.Quote) & strFile, AppWinStyle.NormalFocus)
+                    Shell(Chr(34) & strFile, AppWinStyle.NormalFocus)
                 End If
                 Me.Cursor = Cursors.Default
             End If
 
         Catch ex As Exception
             Me.Cursor = Cursors.Default
-            MyMessage.Show("Unable to save file. " & ex.Message, DomainCollection.MsgStr, Me.Text, CommonDialog.CustomDialogIcons.Error)
+            MyMessage.Show("Unable to save file. " & ex.Message, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Error)
         End Try
         Me.Cursor = Cursors.Default
     End Sub
@@ -173,7 +176,7 @@ Public Class frmMessages
     End Sub
 
     Private Sub mntShowPreviousMessages_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mntShowPreviousMessages.Click
-        DomainCollection.Admin.OpenAdminUserAlertMessages(Nothing)
+        gfrmMDIMain.OpenAdminUserAlertMessages(Nothing)
     End Sub
 
     Private Sub frmMessages_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles ctlMessages.MouseEnter, Me.MouseEnter

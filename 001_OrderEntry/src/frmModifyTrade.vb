@@ -204,7 +204,7 @@ Public Class frmModifyTrade
             Cursor = Cursors.Default
 
         Catch ex As Exception
-            MyMessage.Show(ex.Message, LanguageConstantFromStaticDataFile, Me.Text, CustomDialogIcons.ccdbiError)
+            MyMessage.Show(ex.Message, gstrMyTitle, Me.Text, CustomDialogIcons.ccdbiError)
         End Try
         Return ""
 
@@ -249,13 +249,13 @@ Public Class frmModifyTrade
 
         ' Checks whether backoffice id is selected or not
         If ctlBackOfficeTradeMod.SubUserBackOfficeId.Length = 0 Then
-            MyMessage.Show("BackOffice ID cannot be blank", LanguageConstantFromStaticDataFile, Me.Text, CustomDialogIcons.ccdbiError)
+            MyMessage.Show("BackOffice ID cannot be blank", gstrMyTitle, Me.Text, CustomDialogIcons.ccdbiError)
             Exit Sub
         End If
 
         ' Show confirmation message
         If mlngMultipleTradesCount > NUM_1 Then
-            If MyMessage.Show("You have selected " & mlngMultipleTradesCount & " trades. Do you want to modify all ?", LanguageConstantFromStaticDataFile, Me.Text, CustomDialogButtons.ccdbbYesNo, CustomDialogIcons.ccdbiQuestion) = CustomDialogResults.ccdbrNo Then
+            If MyMessage.Show("You have selected " & mlngMultipleTradesCount & " trades. Do you want to modify all ?", gstrMyTitle, Me.Text, CustomDialogButtons.ccdbbYesNo, CustomDialogIcons.ccdbiQuestion) = CustomDialogResults.ccdbrNo Then
                 Exit Sub
             End If
         End If
@@ -273,7 +273,7 @@ Public Class frmModifyTrade
 
             Cursor = Cursors.WaitCursor
 
-            Dim lstrOutput As String = CreateServletUrl_SendMessage(TradeBean.SERVLET_NAME_EDIT_TRADE, loArgName, loArgVal, False, Nothing, False, "")
+            Dim lstrOutput As String = GetDataFromServer(TradeBean.SERVLET_NAME_EDIT_TRADE, loArgName, loArgVal, False, Nothing, False, "")
 
             ' Create Record Helper object
             loTradeHelper = New RecordHelper(lstrOutput)
@@ -281,10 +281,10 @@ Public Class frmModifyTrade
             ' A first field above zero means an error, and field (0,1) holds its text. A
             ' non-numeric first field makes CInt throw, which lands in the Catch below.
             If CInt(loTradeHelper.getField(NUM_0, NUM_0)) > NUM_0 Then
-                MyMessage.Show(loTradeHelper.getField(NUM_0, NUM_1), LanguageConstantFromStaticDataFile, Me.Text, CustomDialogIcons.ccdbiError)
+                MyMessage.Show(loTradeHelper.getField(NUM_0, NUM_1), gstrMyTitle, Me.Text, CustomDialogIcons.ccdbiError)
             Else
                 If objIsOpenFromTrade Then
-                    MyMessage.Show("Trades Modified Successfully.", LanguageConstantFromStaticDataFile, Me.Text, CustomDialogIcons.ccdbiInfo)
+                    MyMessage.Show("Trades Modified Successfully.", gstrMyTitle, Me.Text, CustomDialogIcons.ccdbiInfo)
                 End If
             End If
             ' The fields are cleared and the form closes after a server error reply as well as

@@ -108,13 +108,13 @@ Public Class frmMstrScreenConfig
         '03-06-2010 code for a blank entry along with duplicate data set
         If cmb1.Text.Trim.Length = 0 AndAlso cmb2.Text.Trim.Length = 0 AndAlso cmb3.Text.Trim.Length = 0 AndAlso _
                    cmb4.Text.Trim.Length = 0 AndAlso cmb5.Text.Trim.Length = 0 Then
-            MyMessage.Show((MsgSelectField), MyMessageTitle, Text, CustomDialogIcons.Warning)
+            MyMessage.Show((MsgSelectField), gstrMyTitle, Text, CustomDialogIcons.Warning)
             cmb1.Focus()
             Exit Sub
         End If
         'Code ends
 
-        If MyMessage.Show((MsgPrmptSaveNewConfig), MyMessageTitle, Text, CustomDialogButtons.YesNo, CustomDialogIcons.Question) = CustomDialogResults.Yes Then Call CreateNewConfigFile()
+        If MyMessage.Show((MsgPrmptSaveNewConfig), gstrMyTitle, Text, CustomDialogButtons.YesNo, CustomDialogIcons.Question) = CustomDialogResults.Yes Then Call CreateNewConfigFile()
 
         Me.DialogResult = Windows.Forms.DialogResult.Yes
 
@@ -180,31 +180,31 @@ Public Class frmMstrScreenConfig
 
             Case "cmb1"
                 If cmb1.Text.Trim.Length > 0 AndAlso (cmb1.Text.Trim = cmb2.Text.Trim OrElse cmb1.Text.Trim = cmb3.Text.Trim OrElse cmb1.Text.Trim = cmb4.Text.Trim OrElse cmb1.Text.Trim = cmb5.Text.Trim) Then
-                    MyMessage.Show((MsgDupModules), MyMessageTitle, Text, CustomDialogIcons.Warning)
+                    MyMessage.Show((MsgDupModules), gstrMyTitle, Text, CustomDialogIcons.Warning)
                     cmb1.Focus()
                     Validate = False
                 End If
             Case "cmb2"
                 If cmb2.Text.Trim.Length > 0 AndAlso (cmb2.Text.Trim = cmb1.Text.Trim OrElse cmb2.Text.Trim = cmb3.Text.Trim OrElse cmb2.Text.Trim = cmb4.Text.Trim OrElse cmb2.Text.Trim = cmb5.Text.Trim) Then
-                    MyMessage.Show((MsgDupModules), MyMessageTitle, Text, CustomDialogIcons.Warning)
+                    MyMessage.Show((MsgDupModules), gstrMyTitle, Text, CustomDialogIcons.Warning)
                     cmb2.Focus()
                     Validate = False
                 End If
             Case "cmb3"
                 If cmb3.Text.Trim.Length > 0 AndAlso (cmb3.Text.Trim = cmb1.Text.Trim OrElse cmb3.Text.Trim = cmb2.Text.Trim OrElse cmb3.Text.Trim = cmb4.Text.Trim OrElse cmb3.Text.Trim = cmb5.Text.Trim) Then
-                    MyMessage.Show((MsgDupModules), MyMessageTitle, Text, CustomDialogIcons.Warning)
+                    MyMessage.Show((MsgDupModules), gstrMyTitle, Text, CustomDialogIcons.Warning)
                     cmb3.Focus()
                     Validate = False
                 End If
             Case "cmb4"
                 If cmb4.Text.Trim.Length > 0 AndAlso (cmb4.Text.Trim = cmb1.Text.Trim OrElse cmb4.Text.Trim = cmb2.Text.Trim OrElse cmb4.Text.Trim = cmb3.Text.Trim OrElse cmb4.Text.Trim = cmb5.Text.Trim) Then
-                    MyMessage.Show((MsgDupModules), MyMessageTitle, Text, CustomDialogIcons.Warning)
+                    MyMessage.Show((MsgDupModules), gstrMyTitle, Text, CustomDialogIcons.Warning)
                     cmb4.Focus()
                     Validate = False
                 End If
             Case "cmb5"
                 If cmb5.Text.Trim.Length > 0 AndAlso (cmb5.Text.Trim = cmb1.Text.Trim OrElse cmb5.Text.Trim = cmb2.Text.Trim OrElse cmb5.Text.Trim = cmb3.Text.Trim OrElse cmb5.Text.Trim = cmb4.Text.Trim) Then
-                    MyMessage.Show((MsgDupModules), MyMessageTitle, Text, CustomDialogIcons.Warning)
+                    MyMessage.Show((MsgDupModules), gstrMyTitle, Text, CustomDialogIcons.Warning)
                     cmb5.Focus()
                     Validate = False
                 End If

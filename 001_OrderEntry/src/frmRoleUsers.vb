@@ -212,7 +212,7 @@ Public Class frmRoleUsers
         Try
             SaveRolesAndUsers()
         Catch ex As Exception
-            MyMessage.Show(ex.Message, CompositeWindow.MessageTitle, Me.Text, CustomDialogIcons.Information)
+            MyMessage.Show(ex.Message, gstrMyTitle, Me.Text, CustomDialogIcons.Information)
         End Try
         Cursor.Current = Cursors.Default
     End Sub
@@ -247,7 +247,7 @@ Public Class frmRoleUsers
             btnCancel.Enabled = True
         End If
         Try
-            If MyMessage.Show("Are you sure you want to remove all users?", CompositeWindow.MessageTitle, Me.Text, CustomDialogButtons.YesNo, CustomDialogIcons.Question) = CustomDialogResults.Yes Then
+            If MyMessage.Show("Are you sure you want to remove all users?", gstrMyTitle, Me.Text, CustomDialogButtons.YesNo, CustomDialogIcons.Question) = CustomDialogResults.Yes Then
                 Dim objListViewItem As ListViewItem
                 Dim objRemovedUsers As RemovedUsers
                 Dim objSelectedAssociatedUsers As AssociatedUsersForSelectedRole
@@ -286,7 +286,7 @@ Public Class frmRoleUsers
                 Next
             End If
         Catch ex As Exception
-            MyMessage.Show(ex.Message, CompositeWindow.MessageTitle, Me.Text, CustomDialogIcons.Information)
+            MyMessage.Show(ex.Message, gstrMyTitle, Me.Text, CustomDialogIcons.Information)
         End Try
         Cursor.Current = Cursors.Default
 
@@ -341,10 +341,10 @@ Public Class frmRoleUsers
                     objListViewItem.Remove()
                 Next
             Else
-                MyMessage.Show("Please select a user to remove.", CompositeWindow.MessageTitle, Me.Text, CustomDialogIcons.Information)
+                MyMessage.Show("Please select a user to remove.", gstrMyTitle, Me.Text, CustomDialogIcons.Information)
             End If
         Catch ex As Exception
-            MyMessage.Show(ex.Message, CompositeWindow.MessageTitle, Me.Text, CustomDialogIcons.Warning)
+            MyMessage.Show(ex.Message, gstrMyTitle, Me.Text, CustomDialogIcons.Warning)
         End Try
         Cursor.Current = Cursors.Default
     End Sub
@@ -407,7 +407,7 @@ Public Class frmRoleUsers
             End If
 
         Catch ex As Exception
-            MyMessage.Show(ex.Message, CompositeWindow.MessageTitle, Me.Text, CustomDialogIcons.Warning)
+            MyMessage.Show(ex.Message, gstrMyTitle, Me.Text, CustomDialogIcons.Warning)
         End Try
         Cursor.Current = Cursors.Default
 
@@ -462,11 +462,11 @@ Public Class frmRoleUsers
                     End If
                 Next
             Else
-                MyMessage.Show("Please select the users to be associated with the selected role.", CompositeWindow.MessageTitle, Me.Text, CustomDialogIcons.Information)
+                MyMessage.Show("Please select the users to be associated with the selected role.", gstrMyTitle, Me.Text, CustomDialogIcons.Information)
             End If
 
         Catch ex As Exception
-            MyMessage.Show(ex.Message, CompositeWindow.MessageTitle, Me.Text, CustomDialogIcons.Warning)
+            MyMessage.Show(ex.Message, gstrMyTitle, Me.Text, CustomDialogIcons.Warning)
         End Try
         Cursor.Current = Cursors.Default
 
@@ -526,7 +526,7 @@ Public Class frmRoleUsers
                 txtSearchUsersForEdit.Focus()
                 Exit Sub
             ElseIf Not (radUserBackOfficeId.Checked OrElse radUserLoginID.Checked OrElse radUserFirstName.Checked) Then
-                MyMessage.Show(fn.SelectSearchCriteriaMessage(), CompositeWindow.MessageTitle, Me.Text, CustomDialogIcons.Information)
+                MyMessage.Show(fn.SelectSearchCriteriaMessage(), gstrMyTitle, Me.Text, CustomDialogIcons.Information)
                 Exit Sub
 
             Else
@@ -549,7 +549,7 @@ Public Class frmRoleUsers
                 objRecord = New RecordSplitter.RecordHelper(strData)
                 'status = 0 means servlet executed successfully 
                 If CDbl(objRecord.getField(0, 0)) <> 0 Then
-                    MyMessage.Show(objRecord.getField(0, 1).ToString, CompositeWindow.MessageTitle, Me.Text, CustomDialogIcons.Information)
+                    MyMessage.Show(objRecord.getField(0, 1).ToString, gstrMyTitle, Me.Text, CustomDialogIcons.Information)
                 Else
                     ' Convert.ToInt16 throws OverflowException for counts above 32767. The Catch
                     ' below shows that as a message, and the list stays empty.
@@ -576,7 +576,7 @@ Public Class frmRoleUsers
                 End If
             End If
         Catch ex As Exception
-            MyMessage.Show(ex.Message, CompositeWindow.MessageTitle, Me.Text, CustomDialogIcons.Information)
+            MyMessage.Show(ex.Message, gstrMyTitle, Me.Text, CustomDialogIcons.Information)
         End Try
         Cursor.Current = Cursors.Default
 
@@ -654,7 +654,7 @@ Public Class frmRoleUsers
             objRecord = New RecordSplitter.RecordHelper(strServletName)
             'status = 0 means servlet executed successfully 
             If CDbl(objRecord.getField(0, 0)) <> 0 Then
-                MyMessage.Show(objRecord.getField(0, 1).ToString, CompositeWindow.MessageTitle, Me.Text, CustomDialogIcons.Information)
+                MyMessage.Show(objRecord.getField(0, 1).ToString, gstrMyTitle, Me.Text, CustomDialogIcons.Information)
             Else
                 Dim intRecordCount As Int16 = Convert.ToInt16(objRecord.getField(0, 2).ToString)
                 'Add the records matching the criteria to the list
@@ -668,7 +668,7 @@ Public Class frmRoleUsers
                 btnFindUserForRole.Enabled = True
             End If
         Catch ex As Exception
-            MyMessage.Show(ex.Message, CompositeWindow.MessageTitle, Me.Text, CustomDialogIcons.Information)
+            MyMessage.Show(ex.Message, gstrMyTitle, Me.Text, CustomDialogIcons.Information)
         End Try
         Cursor.Current = Cursors.Default
     End Sub
@@ -716,12 +716,12 @@ Public Class frmRoleUsers
             strEndUserID = Trim(txtSearchUserForSelectedRole.Text)
 
             If lvwSelectedRoles.SelectedItems.Count < 1 Then
-                MyMessage.Show("Please select a role to be assigned a user.", CompositeWindow.MessageTitle, Me.Text, CustomDialogIcons.Information)
+                MyMessage.Show("Please select a role to be assigned a user.", gstrMyTitle, Me.Text, CustomDialogIcons.Information)
                 Exit Sub
             ElseIf radBackOfficeID.Checked = True Or radLoginID.Checked = True Or radFirstName.Checked Then
                 'If a search option is checked but no criteria is given, display Error
                 If strEndUserID = fn.BlankValue() AndAlso strUserSearchedUserID Is Nothing Then
-                    MyMessage.Show(fn.EnterUserCriteriaMessage(), CompositeWindow.MessageTitle, Me.Text, CustomDialogIcons.Information)
+                    MyMessage.Show(fn.EnterUserCriteriaMessage(), gstrMyTitle, Me.Text, CustomDialogIcons.Information)
                     Exit Sub
                 End If
             End If
@@ -756,7 +756,7 @@ Public Class frmRoleUsers
             objRecord = New RecordSplitter.RecordHelper(strServletName)
             'status = 0 means servlet executed successfully 
             If CDbl(objRecord.getField(0, 0)) <> 0 Then
-                MyMessage.Show(objRecord.getField(0, 1).ToString, CompositeWindow.MessageTitle, Me.Text, CustomDialogIcons.Warning)
+                MyMessage.Show(objRecord.getField(0, 1).ToString, gstrMyTitle, Me.Text, CustomDialogIcons.Warning)
             Else
                 Dim intRecordCount As Int16 = Convert.ToInt16(objRecord.getField(0, 2).ToString)
                 If intRecordCount > 0 Then
@@ -772,11 +772,11 @@ Public Class frmRoleUsers
                     btnRemove.Enabled = True
                     btnRemoveAll.Enabled = True
                 Else
-                    MyMessage.Show(fn.NoAssociatedUsersMessage() & objSearchedRoles.SearchedRoleName & fn.NoAssociatedUsersCriteriaMessage() & strEndUserID & fn.NoAssociatedUsersSearchByMessage() & strSearchCriteria.ToUpper, CompositeWindow.MessageTitle, Me.Text, CustomDialogIcons.Information)
+                    MyMessage.Show(fn.NoAssociatedUsersMessage() & objSearchedRoles.SearchedRoleName & fn.NoAssociatedUsersCriteriaMessage() & strEndUserID & fn.NoAssociatedUsersSearchByMessage() & strSearchCriteria.ToUpper, gstrMyTitle, Me.Text, CustomDialogIcons.Information)
                 End If
             End If
         Catch ex As Exception
-            MyMessage.Show(ex.Message, CompositeWindow.MessageTitle, Me.Text, CustomDialogIcons.Warning)
+            MyMessage.Show(ex.Message, gstrMyTitle, Me.Text, CustomDialogIcons.Warning)
         End Try
         Cursor.Current = Cursors.Default
 
@@ -962,10 +962,10 @@ Public Class frmRoleUsers
             strValue(2) = consolidatedStrRemovedUsers
             'Post the query to Servlet
             strServletData = CompositeWindow.QueryInfoFromDataBase(SERVLET_SAVE_ROLE_USERS, strAssignedUser, strValue, False, Nothing, False, fn.BlankValue())
-            MyMessage.Show(fn.SaveSuccessMessage(), CompositeWindow.MessageTitle, Me.Text, CustomDialogIcons.Information)
+            MyMessage.Show(fn.SaveSuccessMessage(), gstrMyTitle, Me.Text, CustomDialogIcons.Information)
             lvwAssociatedUsers.Items.Clear()
         Catch ex As Exception
-            MyMessage.Show(ex.Message, CompositeWindow.MessageTitle, Me.Text, CustomDialogIcons.Warning)
+            MyMessage.Show(ex.Message, gstrMyTitle, Me.Text, CustomDialogIcons.Warning)
         End Try
         ' These lines run after a failed save as well as a successful one. The change tables and
         ' the selected role are cleared either way, so another save needs a new role lookup first.

@@ -32,7 +32,7 @@ Partial Public Class frmSMSMailUserAlert
             values(0) = Common.Globals.LoginDetails.LoginKey
             values(1) = ctlBackofficeIdControl.SubUserBackOfficeId
 
-            strMessage = Common.Globals.SendHTTPRequest(Constants.HTTPInterfaceID.ID_Get_SubUser_Notification, fields, values, False, Nothing, False, "")
+            strMessage = GetDataFromServer(Constants.HTTPInterfaceID.ID_Get_SubUser_Notification, fields, values, False, Nothing, False, "")
 
             helper = New RecordSplitter.RecordHelper(strMessage)
             ' Field 1 of the same record holds the error text when this is not the success flag.
@@ -142,7 +142,7 @@ Partial Public Class frmSMSMailUserAlert
             values(5) = 0
             values(6) = 0
 
-            strMessage = Common.Globals.SendHTTPRequest(Constants.HTTPInterfaceID.ID_Save_SubUser_Notification, fields, values, False, Nothing, False, "")
+            strMessage = GetDataFromServer(Constants.HTTPInterfaceID.ID_Save_SubUser_Notification, fields, values, False, Nothing, False, "")
 
             helper = New RecordSplitter.RecordHelper(strMessage)
             Dim lstrSuccess As String = helper.getField(0, 0) 'First this stores wether success or fail

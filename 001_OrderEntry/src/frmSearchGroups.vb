@@ -30,13 +30,13 @@ Public Class frmSearchGroups
         Me.Cursor = Cursors.WaitCursor
         strKeys(0) = KEY_GROUP
         strValues(0) = txtGroup.Text
-        strData = Infrastructure.HTTPProcessor.SendRequest(AGGROUPS, strKeys, strValues, False, Nothing, False, cTexts.EMPTY_TEXT)
+        strData = GetDataFromServer(AGGROUPS, strKeys, strValues, False, Nothing, False, cTexts.EMPTY_TEXT)
         Dim objRH As RecordHelper = New RecordHelper(strData)
         ' Field 0 of record 0 carries the status; any other value empties the list.
         If objRH.getField(0, 0) = General.SUCCESS_FLAG Then
             ReadGroups(objRH, lstGroups, True)
         Else
-            MyMessage.Show("No Groups Found", HTTPProcessor.m_EntityManager, Me.Text, CustomDialogIcons.Error)
+            MyMessage.Show("No Groups Found", gstrMyTitle, Me.Text, CustomDialogIcons.Error)
             lstGroups.Items.Clear()
         End If
         Me.Cursor = Cursors.Default
@@ -99,7 +99,7 @@ Public Class frmSearchGroups
             m_blnOkBn = True
             Me.Close()
         Else
-            MyMessage.Show(NO_GROUP_ERR_STR, HTTPProcessor.m_EntityManager, Me.Text, CustomDialogIcons.Error)
+            MyMessage.Show(NO_GROUP_ERR_STR, gstrMyTitle, Me.Text, CustomDialogIcons.Error)
         End If
 
     End Sub

@@ -52,10 +52,10 @@ Public Class frmSingleSignOn
             SingleSignOnLinkWithParameters = GUI.Constants.WEB_SINGLE_SIGN_ON_LINK
             If GUI.Constants.WEB_SINGLE_SIGN_ON_CLIENTCODE.Trim <> "" Then
                 SingleSignOnLinkWithParameters += GUI.Constants.WEB_SINGLE_SIGN_ON_CLIENTCODE
-                If IVR Then
+                If LoginBackOfficeIdControl.BackOffice.IVRS_Configured Then
                     SingleSignOnLinkWithParameters += "|SG:" + iFuncEncodeDecode(LoginBackOfficeIdControl.BackOffice.IVRS_LoginId)
                 Else
-                    SingleSignOnLinkWithParameters += "|SG:" + iFuncEncodeDecode(Tools.UserLoginId)
+                    SingleSignOnLinkWithParameters += "|SG:" + iFuncEncodeDecode(gobjUtilityLoginDetails.UserLoginId)
                 End If
 
             End If
@@ -68,7 +68,7 @@ Public Class frmSingleSignOn
 
             End If
         Else
-            MyMessage.Show("Please Contact your Service Provider to add Single Sign On Link in Config File", Tools.SystemName, Me.Text, CustomDialogIcons.Error)
+            MyMessage.Show("Please Contact your Service Provider to add Single Sign On Link in Config File", gstrMyTitle, Me.Text, CustomDialogIcons.Error)
         End If
 
     End Sub
@@ -83,7 +83,7 @@ Public Class frmSingleSignOn
         For intCount = 1 To Len(strValue)
             intConvert = Asc(Mid(strValue, intCount, 1))
             intConvert = intConvert Xor intCouterAscii
-            strResult &= Right("0" & Hex(intConvert), 2)
+            strResult &= Strings.Right("0" & Hex(intConvert), 2)
         Next
         Return strResult
     End Function

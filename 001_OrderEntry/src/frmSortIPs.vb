@@ -1,5 +1,7 @@
 Public Class frmSortIPs
     Inherits GUI.cmpForm
+    ''' <summary>Joins the addresses of the list in the order the user left them.</summary>
+    Private Const SEPERATOR_COMMA_SYVELIA As String = ","
 
     Private Sub New()
     End Sub

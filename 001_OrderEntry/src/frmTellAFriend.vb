@@ -3,6 +3,9 @@ Imports RecordSplitter
 Imports Infrastructure.Logger
 
 Public Class frmTellAFriend
+    ''' <summary>The client web service that passes the recommendation on.</summary>
+    Private Const URL_ClientWebService As String = "ClientWebService"
+
 #Region " Constructor "
 
     Public Sub New()
@@ -25,7 +28,7 @@ Public Class frmTellAFriend
         ' A message of only spaces counts as empty. The trimmed text is what gets sent.
         If String.IsNullOrEmpty(txtDetails.Text.Trim) = True Then
             txtDetails.Focus()
-            CommonDialog.MyMessage.Show("Please Type Message", MainForm, Me.Text, CommonDialog.CustomDialogIcons.Exclamation)
+            CommonDialog.MyMessage.Show("Please Type Message", gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Exclamation)
             Exit Sub
         End If
         ' infos and value are paired by index; only index 0 is filled.
@@ -33,12 +36,12 @@ Public Class frmTellAFriend
         Dim value(0 To 3) As String
         infos(0) = "RequestType"
         value(0) = txtDetails.Text.Trim
-        Dim result As String = SendHTTPRequest(URL_ClientWebService, infos, value, False, Nothing, False, "")
+        Dim result As String = GetDataFromServer(URL_ClientWebService, infos, value, False, Nothing, False, "")
         Dim Reader As RecordHelper = New RecordHelper(result)
         ' Field 0 of row 0 is a status. Above zero shows the error text in field 1, otherwise the
         ' form closes. A non-numeric status makes CInt throw.
         If CInt(Reader.getField(0, 0)) > 0 Then
-            CommonDialog.MyMessage.Show(Reader.getField(0, 1), MainForm, Me.Text, CommonDialog.CustomDialogIcons.Exclamation)
+            CommonDialog.MyMessage.Show(Reader.getField(0, 1), gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Exclamation)
         Else
             Me.Close()
         End If

@@ -98,7 +98,7 @@ Public Class frmTransferDeposit
         If strMessage = "" Then
 
         Else
-            MyMessage.Show(strMessage, MyGlobalTrade.MainForm, Text, CustomDialogIcons.Information)
+            MyMessage.Show(strMessage, gstrMyTitle, Text, CustomDialogIcons.Information)
             Exit Sub
         End If
 
@@ -128,16 +128,16 @@ Public Class frmTransferDeposit
             strMessage = MyGlobalTrade.MakeRequest(Constants.UserConstants.URL_TRANSFER_USER_DEPOSIT, strParameters, strValues, False, Nothing, False, "")
             saResponse = New RecordHelper(strMessage)
             If saResponse.getField(0, 0) = Constants.ProcessInstructionCodes.OK Then
-                MyMessage.Show(saResponse.getField(0, 1), MyGlobalTrade.MainForm, Text, CustomDialogIcons.Information)
+                MyMessage.Show(saResponse.getField(0, 1), gstrMyTitle, Text, CustomDialogIcons.Information)
                 RaiseEvent OnTransferComplete(True)
             Else
-                MyMessage.Show(saResponse.getField(0, 1), MyGlobalTrade.MainForm, Text, CustomDialogIcons.Error)
+                MyMessage.Show(saResponse.getField(0, 1), gstrMyTitle, Text, CustomDialogIcons.Error)
                 RaiseEvent OnTransferComplete(False)
             End If
             ' The form closes after both OK and error responses. Only an exception leaves it open.
             Me.Close()
         Catch ex As Exception
-            MyMessage.Show(ex.Message, MyGlobalTrade.MainForm, Text, CustomDialogIcons.Error)
+            MyMessage.Show(ex.Message, gstrMyTitle, Text, CustomDialogIcons.Error)
         End Try
     End Sub
 
@@ -169,7 +169,7 @@ Public Class frmTransferDeposit
                 ' If the status is not OK, this box stays empty, so validate rejects every submit.
                 txtMaxAmount.Text = f_saCurrencyBreakUp.getField(1, 0)
             Else
-                MyMessage.Show(f_saCurrencyBreakUp.getField(0, 1), MyGlobalTrade.MainForm, Text, CustomDialogIcons.Error)
+                MyMessage.Show(f_saCurrencyBreakUp.getField(0, 1), gstrMyTitle, Text, CustomDialogIcons.Error)
             End If
             ' Destinations are loaded even when the status is not OK. Rows must stay in record
             ' order so combo indices line up with row - 2.
@@ -179,7 +179,7 @@ Public Class frmTransferDeposit
                 Next
             End If
         Catch ex As Exception
-            MyMessage.Show(ex.Message, MyGlobalTrade.MainForm, Text, CustomDialogIcons.Error)
+            MyMessage.Show(ex.Message, gstrMyTitle, Text, CustomDialogIcons.Error)
         End Try
     End Sub
 

@@ -43,7 +43,7 @@ Public Class frmUnfreezeOTPVerification
 
         ' Only an empty box is rejected; a code shorter than six digits is sent as typed.
         If CmpOTPText.Text = StringConstants.EMPTY_STRING Then
-            UtilFXs.ShowMessage(Me, ResMsgConst.RES_OTP_NOTENTERED, StringConstants.RESPONSE_ALERT, Me.Text, MessageBoxIcon.Information)
+            ShowMessage(Me, ResMsgConst.RES_OTP_NOTENTERED, StringConstants.RESPONSE_ALERT, Me.Text, MessageBoxIcon.Information)
             CmpOTPText.Focus()
             Exit Sub
         End If
@@ -52,7 +52,7 @@ Public Class frmUnfreezeOTPVerification
         sUSUpdateSqVal(OTP_PARAMS.USLOGINID) = UCase(lstUSLOGINID)
 
         Try
-            sResp = UtilFXs.SendRequest(UserConstants.URL_VALIDATE_UNFREEZE_USER_OTP, sUSUpdateSqParams, sUSUpdateSqVal, False, Nothing, False, StringConstants.EMPTY_STRING)
+            sResp = GetDataFromServer(UserConstants.URL_VALIDATE_UNFREEZE_USER_OTP, sUSUpdateSqParams, sUSUpdateSqVal, False, Nothing, False, StringConstants.EMPTY_STRING)
             ' The response is line-terminated before it is split into records.
             sResp &= FixedParts.vbCarriageReturnLineFeed
             Dim fields As RecordSplitter.RecordHelper = New RecordSplitter.RecordHelper(sResp)
@@ -69,10 +69,10 @@ Public Class frmUnfreezeOTPVerification
                 lstResponse = StringConstants.EMPTY_STRING
             End If
             If iStatus = 0 Then
-                UtilFXs.ShowMessage(Me, sMessage, StringConstants.APPLICATION_TITLE, Me.Text, MessageBoxIcon.Information)
+                ShowMessage(Me, sMessage, StringConstants.APPLICATION_TITLE, Me.Text, MessageBoxIcon.Information)
             End If
             If iStatus = 1 Then
-                UtilFXs.ShowMessage(Me, sMessage, StringConstants.APPLICATION_TITLE, Me.Text, MessageBoxIcon.Information)
+                ShowMessage(Me, sMessage, StringConstants.APPLICATION_TITLE, Me.Text, MessageBoxIcon.Information)
                 CmpOTPText.Focus()
                 CmpOTPText.SelectAll()
                 Exit Sub
@@ -137,7 +137,7 @@ Public Class frmUnfreezeOTPVerification
 
         End If
 
-        sResp = UtilFXs.SendRequest(UserConstants.URL_UNFREEZE_USER_REQUEST, sOTPResendParams, sOTPResendInputs, False, Nothing, False, StringConstants.EMPTY_STRING)
+        sResp = GetDataFromServer(UserConstants.URL_UNFREEZE_USER_REQUEST, sOTPResendParams, sOTPResendInputs, False, Nothing, False, StringConstants.EMPTY_STRING)
 
         ' An empty response shows no message and leaves the button enabled.
         If Not sResp = StringConstants.EMPTY_STRING Then
@@ -146,7 +146,7 @@ Public Class frmUnfreezeOTPVerification
             ' Resend treats "1" as success, while the verify response treats status 0 as success
             ' and 1 as a retry.
             If fields.getField(0, 0) = StringConstants.ONE Then
-                UtilFXs.ShowMessage(Me, UserConstants.RES_OTP_RESEND_SUCCESS, UserConstants.RESPONSE_ALERT, Me.Text, MessageBoxIcon.Information)
+                ShowMessage(Me, UserConstants.RES_OTP_RESEND_SUCCESS, UserConstants.RESPONSE_ALERT, Me.Text, MessageBoxIcon.Information)
 
 
                 'disable button for some time
@@ -163,7 +163,7 @@ Public Class frmUnfreezeOTPVerification
                     _otpResendTimer.Start()
                 End If
             Else
-                UtilFXs.ShowMessage(Me, fields.getField(0, 1), UserConstants.RESPONSE_ALERT, Me.Text, MessageBoxIcon.Warning)
+                ShowMessage(Me, fields.getField(0, 1), UserConstants.RESPONSE_ALERT, Me.Text, MessageBoxIcon.Warning)
             End If
         End If
 

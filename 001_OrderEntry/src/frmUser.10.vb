@@ -39,7 +39,7 @@ Partial Public Class frmUser
         ' This rule runs before any add or edit check, so it also applies to Save with no mode
         ' active. All three product boxes checked needs a type equal to fn.CONST_ACTIVE.
         If chk_Margin.Checked And chk_Delivery.Checked And chk_MTF.Checked And cmb_Type.SelectedItem <> fn.CONST_ACTIVE Then
-            MyMessage.Show(fn.MSG_UPDATE_USER_STATUS, apps.TXT_WARNING, Me.Text, CommonDialog.CustomDialogIcons.Warning)
+            MyMessage.Show(fn.MSG_UPDATE_USER_STATUS, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Warning)
             Exit Sub
         End If
         Dim res As String
@@ -50,11 +50,11 @@ Partial Public Class frmUser
         If (edituser = True) Then
             If LastStatus.Trim() <> fn.CONST_BLANK Then
                 If LastStatus.Trim() = fn.CONST_ZERO_POINT AndAlso cmb_Type.Text.Trim() = fn.CONST_ZERO_ACTIVE Then
-                    MyMessage.Show(fn.MSG_User_NOT_ACTIVE, apps.TXT_WARNING, Me.Text, CommonDialog.CustomDialogIcons.Warning)
+                    MyMessage.Show(fn.MSG_User_NOT_ACTIVE, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Warning)
                     Exit Sub
                 End If
                 If LastStatus.Trim() = fn.CONST_ZERO_ACTIVE AndAlso cmb_Type.Text.Trim() = fn.CONST_ZERO_POINT Then
-                    MyMessage.Show(fn.MSG_Zero_NOT_ACTIVE, apps.TXT_WARNING, Me.Text, CommonDialog.CustomDialogIcons.Warning)
+                    MyMessage.Show(fn.MSG_Zero_NOT_ACTIVE, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Warning)
                     Exit Sub
                 End If
             End If
@@ -64,25 +64,25 @@ Partial Public Class frmUser
 
             ' A blank login id skips ValidateLogin. Only a non-blank id must pass it.
             If txtLoginId.Text.Trim() <> fn.CONST_BLANK And Not ValidateLogin(txtLoginId.Text) Then
-                MyMessage.Show(fn.MSG_INVAILD_LOGIN_ID, apps.TXT_WARNING, Me.Text, CommonDialog.CustomDialogIcons.Warning)
+                MyMessage.Show(fn.MSG_INVAILD_LOGIN_ID, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Warning)
                 Exit Sub
             ElseIf String.IsNullOrEmpty(txtBackOfficeId.Text.Trim()) OrElse Not (txtBackOfficeId.Text.Trim().Length = 10) Then
-                MyMessage.Show(fn.MSG_BACKOFFICE_ID, apps.TXT_WARNING, Me.Text, CommonDialog.CustomDialogIcons.Warning)
+                MyMessage.Show(fn.MSG_BACKOFFICE_ID, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Warning)
                 txtBackOfficeId.Focus()
                 Exit Sub
             ElseIf Not IsAlphaNumeric(txtBackOfficeId.Text.Trim()) Then
-                MyMessage.Show(fn.MSG_BACKOFFICE_ID, apps.TXT_WARNING, Me.Text, CommonDialog.CustomDialogIcons.Warning)
+                MyMessage.Show(fn.MSG_BACKOFFICE_ID, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Warning)
                 txtBackOfficeId.Focus()
                 Exit Sub
             ElseIf Not (Validate_LoginPassword()) Then
-                MyMessage.Show(fn.MSG_LOGIN_PASSWORD_MATCH, apps.TXT_WARNING, Me.Text, CommonDialog.CustomDialogIcons.Warning)
+                MyMessage.Show(fn.MSG_LOGIN_PASSWORD_MATCH, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Warning)
                 Exit Sub
             ElseIf Not ValidateChar(txt_MailPassword.Text.ToString()) Then
-                MyMessage.Show(fn.MSG_MAIL_PASSWORD, apps.TXT_WARNING, Me.Text, CommonDialog.CustomDialogIcons.Warning)
+                MyMessage.Show(fn.MSG_MAIL_PASSWORD, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Warning)
                 txt_MailPassword.Focus()
                 Exit Sub
             ElseIf InStr(TxtPhone.Text.Trim(), fn.CONST_QUESTION) > 0 Then
-                MyMessage.Show(fn.MSG_INVALID_PHONE_NUMBER, apps.TXT_WARNING, Me.Text, CommonDialog.CustomDialogIcons.Warning)
+                MyMessage.Show(fn.MSG_INVALID_PHONE_NUMBER, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Warning)
                 Exit Sub
             Else
 
@@ -137,7 +137,7 @@ Partial Public Class frmUser
                     ' stops, so each is nonzero past this check.
                     ReadDepositPrefPermissions()
                     If USMarginProductPref = 0 OrElse USDeliveryProductPref = 0 OrElse USMTFProductPref = 0 OrElse USPTSTProductPref = 0 Then
-                        MyMessage.Show(fn.MSG_LOGIN_PASSWORD_MATCH, apps.TXT_WARNING, Me.Text, CommonDialog.CustomDialogIcons.Warning)
+                        MyMessage.Show(fn.MSG_LOGIN_PASSWORD_MATCH, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Warning)
                         Exit Sub
                     End If
                     ' Set Data for PostField
@@ -176,10 +176,10 @@ Partial Public Class frmUser
                             altColumnNames(29) = USPTSTProductPref
                         End If
 
-                        res = ContactServerForResults(UserConstants.URL_ADD_USER, columnNames, altColumnNames, False, Nothing, False, fn.CONST_BLANK)
+                        res = GetDataFromServer(UserConstants.URL_ADD_USER, columnNames, altColumnNames, False, Nothing, False, fn.CONST_BLANK)
                     End If
                 Catch ex As Exception
-                    MyMessage.Show(ex.Message, apps.TXT_WARNING, Me.Text, CommonDialog.CustomDialogIcons.Warning)
+                    MyMessage.Show(ex.Message, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Warning)
                 End Try
                 ' The first character of the reply is compared with 1 numerically. A leading "1"
                 ' means failure, and the text from index 2 on is shown. Any other leading
@@ -194,11 +194,11 @@ Partial Public Class frmUser
                         txt_Login.Text = resultRecord.getField(1, 0)
                         txtUserID.Text = resultRecord.getField(2, 0)
                         Dim resMessage As String = resultRecord.getField(0, 1)
-                        MyMessage.Show(resMessage, apps.TXT_WARNING, Me.Text, CommonDialog.CustomDialogIcons.Information)
+                        MyMessage.Show(resMessage, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Information)
                         btnUserAddresses.Enabled = True
                     Else
                         Dim resMessage As String = resultRecord.getField(0, 1)
-                        MyMessage.Show(resMessage, apps.TXT_WARNING, Me.Text, CommonDialog.CustomDialogIcons.Information)
+                        MyMessage.Show(resMessage, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Information)
                         txtUserID.Text = resultRecord.getField(2, 0)
                     End If
                     ' The last-updated messages are rebuilt only while the timestamp label is
@@ -222,7 +222,7 @@ Partial Public Class frmUser
                     edituser = False
                     LastStatus = fn.CONST_BLANK
                 Else
-                    MyMessage.Show(res.Substring(2), apps.TXT_WARNING, Me.Text, CommonDialog.CustomDialogIcons.Warning)
+                    MyMessage.Show(res.Substring(2), gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Warning)
                 End If
             End If
         End If
@@ -335,7 +335,7 @@ Partial Public Class frmUser
                 cmbEntityType.Enabled = False
                 newAddress()
             Else
-                MyMessage.Show(fn.MSG_TIMER_START, apps.TXT_WARNING, Me.Text, CommonDialog.CustomDialogIcons.Warning)
+                MyMessage.Show(fn.MSG_TIMER_START, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Warning)
                 Exit Sub
             End If
         Else
@@ -377,19 +377,19 @@ Partial Public Class frmUser
 
             ' The address name must pass the same ValidateLogin rule as a login id.
             If Not ValidateLogin(txtAddressName.Text) Then
-                MyMessage.Show(fn.MSG_INVALID_ADDRESS_NAME, apps.TXT_WARNING, Me.Text, CommonDialog.CustomDialogIcons.Warning)
+                MyMessage.Show(fn.MSG_INVALID_ADDRESS_NAME, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Warning)
                 Exit Sub
             End If
 
             ' IsNumeric rejects an empty street number.
             If (Not IsNumeric(txtStreetNumber.Text)) Then
-                MyMessage.Show(fn.MSG_ADDRESS_NUMBER, apps.TXT_WARNING, Me.Text, CommonDialog.CustomDialogIcons.Warning)
+                MyMessage.Show(fn.MSG_ADDRESS_NUMBER, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Warning)
                 Exit Sub
             End If
 
             If (ValidateTelephone() = False) Then
 
-                MyMessage.Show(fn.MSG_INVALID_TELEPHONE, apps.TXT_WARNING, Me.Text, CommonDialog.CustomDialogIcons.Warning)
+                MyMessage.Show(fn.MSG_INVALID_TELEPHONE, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Warning)
                 Exit Sub
 
             End If
@@ -422,10 +422,10 @@ Partial Public Class frmUser
                     res = UI.apps.ContactServerForResults(UserConstants.URL_EDIT_ADDRESS, columnNames, altColumnNames, False, Nothing, False, fn.CONST_BLANK)
 
                 Else
-                    res = ContactServerForResults(UserConstants.URL_ADD_ADDRESS, columnNames, altColumnNames, False, Nothing, False, fn.CONST_BLANK)
+                    res = GetDataFromServer(UserConstants.URL_ADD_ADDRESS, columnNames, altColumnNames, False, Nothing, False, fn.CONST_BLANK)
                 End If
             Catch ex As Exception
-                MyMessage.Show(ex.Message, apps.TXT_WARNING, Me.Text, CommonDialog.CustomDialogIcons.Warning)
+                MyMessage.Show(ex.Message, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Warning)
             End Try
 
             resultRecord = New RecordSplitter.RecordHelper(res)
@@ -439,10 +439,10 @@ Partial Public Class frmUser
                     ' Fixed slices: add shows 18 characters and edit 19 characters, both from
                     ' index 2. The reply must be at least 20 or 21 characters long, or Substring
                     ' throws.
-                    MyMessage.Show(res.Substring(2, 18), apps.TXT_WARNING, Me.Text, CommonDialog.CustomDialogIcons.Information)
+                    MyMessage.Show(res.Substring(2, 18), gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Information)
 
                 Else
-                    MyMessage.Show(res.Substring(2, 19), apps.TXT_WARNING, Me.Text, CommonDialog.CustomDialogIcons.Information)
+                    MyMessage.Show(res.Substring(2, 19), gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Information)
                     txtAddressUsername.Text = resultRecord.getField(2, 0)
                 End If
                 EnableControls(grpUserAddressesDetails.Controls, False)
@@ -457,7 +457,7 @@ Partial Public Class frmUser
                 checkAdd = False
                 checkEdit = False
             Else
-                MyMessage.Show(res.Substring(2), apps.TXT_WARNING, Me.Text, CommonDialog.CustomDialogIcons.Warning)
+                MyMessage.Show(res.Substring(2), gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Warning)
             End If
         End If
     End Sub
@@ -525,7 +525,7 @@ Partial Public Class frmUser
                 cmbSecondaryEntityType.Enabled = False
                 newSecondary()
             Else
-                MyMessage.Show(fn.MSG_TIMER_START, apps.TXT_WARNING, Me.Text, CommonDialog.CustomDialogIcons.Warning)
+                MyMessage.Show(fn.MSG_TIMER_START, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Warning)
                 Exit Sub
             End If
         Else

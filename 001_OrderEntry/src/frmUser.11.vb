@@ -33,16 +33,16 @@ Public Partial Class frmUser
             Dim strAddAddressFields() As String
             'If All data Valid then
             If Not IsValidPersonalData() Then
-                MyMessage.Show(fn.EmptyFieldsNotAllowed, lng.strMessage, Me.Text, CustomDialogIcons.EXCLAMATION)
+                MyMessage.Show(fn.EmptyFieldsNotAllowed, gstrMyTitle, Me.Text, CustomDialogIcons.EXCLAMATION)
                 Exit Sub
             End If
             If Not IsValidUserName(txtADFIELD41.Text) Then
-                MyMessage.Show(fn.InvalidEntityId, lng.strMessage, Me.Text, CustomDialogIcons.EXCLAMATION)
+                MyMessage.Show(fn.InvalidEntityId, gstrMyTitle, Me.Text, CustomDialogIcons.EXCLAMATION)
                 Exit Sub
             End If
             ' Accepts any text VB IsNumeric parses, including signs and decimals.
             If Not IsNumeric(txtADFIELD42.Text) Then
-                MyMessage.Show(fn.InvalidZipCode, lng.strMessage, Me.Text, CustomDialogIcons.EXCLAMATION)
+                MyMessage.Show(fn.InvalidZipCode, gstrMyTitle, Me.Text, CustomDialogIcons.EXCLAMATION)
                 Exit Sub
             End If
             ' A non-blank txtADFIELD40 holds an existing address id, so the record is sent as an
@@ -76,7 +76,7 @@ Public Partial Class frmUser
                 End If
 
             Catch exp As Exception
-                MyMessage.Show(exp.Message, lng.strMessage, Me.Text, CustomDialogIcons.EXCLAMATION)
+                MyMessage.Show(exp.Message, gstrMyTitle, Me.Text, CustomDialogIcons.EXCLAMATION)
                 Exit Sub
             End Try
             m_rhpAddress = New RecordHelper(strResponse)
@@ -89,9 +89,9 @@ Public Partial Class frmUser
                     ' this address therefore takes the edit URL instead of adding it again.
                     txtADFIELD40.Text = m_rhpAddress.getField(1, 0)
                     txtADFIELD2.Text = m_rhpAddress.getField(2, 0)
-                    MyMessage.Show(strResponse.Substring(2, 18), lng.strMessage, Me.Text, CustomDialogIcons.SUCCESS)
+                    MyMessage.Show(strResponse.Substring(2, 18), gstrMyTitle, Me.Text, CustomDialogIcons.SUCCESS)
                 Else
-                    MyMessage.Show(strResponse.Substring(2, 19), lng.strMessage, Me.Text, CustomDialogIcons.SUCCESS)
+                    MyMessage.Show(strResponse.Substring(2, 19), gstrMyTitle, Me.Text, CustomDialogIcons.SUCCESS)
                     txtADFIELD2.Text = m_rhpAddress.getField(2, 0)
                 End If
                 ' Leaves add and edit mode only after a successful reply. On failure the entered
@@ -105,7 +105,7 @@ Public Partial Class frmUser
                 m_blnAddIsActive = False
                 m_blnEditIsActive = False
             Else
-                MyMessage.Show(strResponse.Substring(2), lng.strMessage, Me.Text, CustomDialogIcons.EXCLAMATION)
+                MyMessage.Show(strResponse.Substring(2), gstrMyTitle, Me.Text, CustomDialogIcons.EXCLAMATION)
             End If
 
         End If
@@ -532,7 +532,7 @@ Public Partial Class frmUser
         ' A first field of 1 marks an error, and its message is in field (0,1). CInt throws if
         ' that field is not numeric.
         If CInt(m_rhpGetAddressRecord.getField(0, 0)) = 1 Then
-            MyMessage.Show(m_rhpGetAddressRecord.getField(0, 1), lng.strMessage, Me.Text, CustomDialogIcons.EXCLAMATION)
+            MyMessage.Show(m_rhpGetAddressRecord.getField(0, 1), gstrMyTitle, Me.Text, CustomDialogIcons.EXCLAMATION)
         End If
 
     End Sub

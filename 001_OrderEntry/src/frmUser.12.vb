@@ -573,16 +573,16 @@ Partial Public Class frmUser
             ' The first "|" field is the status and the second is the message shown on failure.
             Dim stringArray() As String = data.Split("|"c)
             If stringArray(0) <> SUCCESS_FLAG Then 'Not OK
-                MyMessage.Show(stringArray(1).ToString, LanguageTranslation.Common.COMMON, Me.Text, CustomDialogIcons.Error)
+                MyMessage.Show(stringArray(1).ToString, gstrMyTitle, Me.Text, CustomDialogIcons.Error)
                 Return
             End If
 
             ' In add mode the saved value is read back from the server after saving.
             If Me.Mode = ADD_MODE Then
-                MyMessage.Show(LanguageTranslation.Message.MTM_SAVED, LanguageTranslation.Common.COMMON, Me.Text, CustomDialogIcons.Information)
+                MyMessage.Show(LanguageTranslation.Message.MTM_SAVED, gstrMyTitle, Me.Text, CustomDialogIcons.Information)
                 Call GetMTMAdmin()
             Else
-                MyMessage.Show(LanguageTranslation.Message.MTM_SAVED, LanguageTranslation.Common.COMMON, Me.Text, CustomDialogIcons.Information)
+                MyMessage.Show(LanguageTranslation.Message.MTM_SAVED, gstrMyTitle, Me.Text, CustomDialogIcons.Information)
             End If
 
         Catch ex As Exception

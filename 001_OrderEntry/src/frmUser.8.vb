@@ -113,7 +113,7 @@ Partial Public Class frmUser
         strValue(4) = txtOwner.Text
 
         Try
-            strData = CallServletAsGET(UserConstants.SERVLET_USER_SEARCH, strParam, strValue, False, Nothing, False, ZERO_TEXT)
+            strData = GetDataFromServer(UserConstants.SERVLET_USER_SEARCH, strParam, strValue, False, Nothing, False, ZERO_TEXT)
         Catch exp As Exception
             MyMessage.Show(exp.Message, COMMON_ERR_LOCALIZE_ID, Text, CustomDialogIcons.Exclamation)
             Cursor = Cursors.Default

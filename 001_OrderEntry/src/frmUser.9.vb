@@ -303,7 +303,7 @@ Partial Public Class frmUser
         Dim paramValues(3) As String
         ' Input that is only whitespace counts as empty, and the trimmed text is what gets sent.
         If txtDefaultWatch.Text.Trim = G_EMPTY_STRING Then
-            MyMessage.Show("Please enter the default watch.", G_GetTitle, Text, CustomDialogIcons.Information)
+            MyMessage.Show("Please enter the default watch.", gstrMyTitle, Text, CustomDialogIcons.Information)
             Exit Sub
         End If
 
@@ -313,9 +313,9 @@ Partial Public Class frmUser
         ' Any exception from the request is shown to the user and ends the handler before the
         ' response is parsed.
         Try
-            response = G_GetHTTPResponse(Constants.MarketwatchConstants.URL_ADD_DEFAULT_MARKET_WATCH, paramKeys, paramValues, False, Nothing, False, G_EMPTY_STRING)
+            response = GetDataFromServer(Constants.MarketwatchConstants.URL_ADD_DEFAULT_MARKET_WATCH, paramKeys, paramValues, False, Nothing, False, G_EMPTY_STRING)
         Catch ex As Exception
-            MyMessage.Show(ex.Message, G_GetTitle, Text, CustomDialogIcons.Error)
+            MyMessage.Show(ex.Message, gstrMyTitle, Text, CustomDialogIcons.Error)
             Exit Sub
         End Try
         ' This local variable hides the class field of the same name, so the record helper set up
@@ -325,10 +325,10 @@ Partial Public Class frmUser
         ' A zero in the first field shows the message from the third field. Any other value shows
         ' the second field.
         If objRecordhelper.getField(0, 0) = 0 Then
-            MyMessage.Show(objRecordhelper.getField(0, 2), G_GetTitle, Text, CustomDialogIcons.Information)
+            MyMessage.Show(objRecordhelper.getField(0, 2), gstrMyTitle, Text, CustomDialogIcons.Information)
             Exit Sub
         Else
-            MyMessage.Show(objRecordhelper.getField(0, 1), G_GetTitle, Text, CustomDialogIcons.Information)
+            MyMessage.Show(objRecordhelper.getField(0, 1), gstrMyTitle, Text, CustomDialogIcons.Information)
         End If
 
     End Sub

@@ -115,18 +115,18 @@ Partial Public Class frmUserAlerts
 
         If rbtValue.Checked Then
             If cmbExchange.Text = General_OLD.fn._A() Then
-                MyMessage.Show(General_OLD.fn.MsgExchangeNotSelected(), DialogButtonsOk, Me.Text, CustomDialogIcons.Warning)
+                MyMessage.Show(General_OLD.fn.MsgExchangeNotSelected(), gstrMyTitle, Me.Text, CustomDialogIcons.Warning)
                 Return
             End If
 
             If cmbSegment.Text = General_OLD.fn._A() Then
-                MyMessage.Show(General_OLD.fn.MsgSegmentNotSelected(), DialogButtonsOk, Me.Text, CustomDialogIcons.Warning)
+                MyMessage.Show(General_OLD.fn.MsgSegmentNotSelected(), gstrMyTitle, Me.Text, CustomDialogIcons.Warning)
                 Return
             End If
 
             If ExchangeHelper.GetMarketId(cmbSegment.Text.ToUpper()) = Constants.General.MKT_EQUITY_VALUE OrElse ExchangeHelper.GetMarketId(cmbSegment.Text.ToUpper()) = Constants.General.MKT_EGR_VALUE Then
                 If cmbSecName.Text.Trim() = General_OLD.fn._A() AndAlso txtTokenName.Text.Trim() = General_OLD.fn._A() Then
-                    MyMessage.Show(General_OLD.fn.MsgSecurityNotSelected(), DialogButtonsOk, Me.Text, CustomDialogIcons.Warning)
+                    MyMessage.Show(General_OLD.fn.MsgSecurityNotSelected(), gstrMyTitle, Me.Text, CustomDialogIcons.Warning)
                     Return
                 End If
 
@@ -163,14 +163,14 @@ Partial Public Class frmUserAlerts
                 ' filled contract goes on to IsValidContract.
                 If mContract.InstrumentName = General_OLD.fn._A() AndAlso mContract.Symbol = General_OLD.fn._A() AndAlso mContract.ExpiryDate = General_OLD.fn._A() AndAlso _
                         mContract.DisplayStrikePrice = General_OLD.fn._A() AndAlso mContract.OptionType = General_OLD.fn._A() Then
-                    MyMessage.Show(General_OLD.fn.MsgContractNotSelected(), DialogButtonsOk, Me.Text, CustomDialogIcons.Warning)
+                    MyMessage.Show(General_OLD.fn.MsgContractNotSelected(), gstrMyTitle, Me.Text, CustomDialogIcons.Warning)
                     Return
                 End If
 
                 strMessage = mContract.IsValidContract()
 
                 If Not strMessage = General_OLD.fn._A() Then
-                    MyMessage.Show(strMessage, DialogButtonsOk, Me.Text, CustomDialogIcons.Warning)
+                    MyMessage.Show(strMessage, gstrMyTitle, Me.Text, CustomDialogIcons.Warning)
                     Return
                 End If
 
@@ -186,7 +186,7 @@ Partial Public Class frmUserAlerts
             cmbExchange.SelectedIndex = 0
             cmbSegment.SelectedIndex = 0
             If cmbIndices.SelectedIndex = -1 Then
-                MyMessage.Show(General_OLD.fn.MsgIndicesNotFound(), DialogButtonsOk, Me.Text, CustomDialogIcons.Warning)
+                MyMessage.Show(General_OLD.fn.MsgIndicesNotFound(), gstrMyTitle, Me.Text, CustomDialogIcons.Warning)
                 Return
             End If
         End If
@@ -195,17 +195,17 @@ Partial Public Class frmUserAlerts
         ' For example, at 15:00 an expiry of today 09:00 is accepted, while yesterday 23:59 is
         ' rejected.
         If DateTime.Compare(CType(dtpExpireDateTime.Text, Date), DateTime.Now.ToLongDateString()) < 0 Then
-            MyMessage.Show(General_OLD.fn.MsgExpDateLesser(), DialogButtonsOk, Me.Text, CustomDialogIcons.Warning)
+            MyMessage.Show(General_OLD.fn.MsgExpDateLesser(), gstrMyTitle, Me.Text, CustomDialogIcons.Warning)
             Return
         End If
 
         If String.IsNullOrWhiteSpace(cmbInterval.Text) Then
-            MyMessage.Show(General_OLD.fn.MsgIntervalNotSelected(), DialogButtonsOk, Me.Text, CustomDialogIcons.Warning)
+            MyMessage.Show(General_OLD.fn.MsgIntervalNotSelected(), gstrMyTitle, Me.Text, CustomDialogIcons.Warning)
             Return
         End If
 
         If String.IsNullOrWhiteSpace(txtDescription.Text) Then
-            MyMessage.Show(General_OLD.fn.MsgDescriptionNotEntered(), DialogButtonsOk, Me.Text, CustomDialogIcons.Warning)
+            MyMessage.Show(General_OLD.fn.MsgDescriptionNotEntered(), gstrMyTitle, Me.Text, CustomDialogIcons.Warning)
             Return
         End If
 
@@ -213,7 +213,7 @@ Partial Public Class frmUserAlerts
         If Not txtTradeVol.Text.Trim = General_OLD.fn._A() Then
             strMessage = UtilityValidateChar.ValidateVolume(txtTradeVol.Text, 9999999999, 0, 0, True)
             If Not strMessage = General_OLD.fn.BlankField() Then
-                MyMessage.Show(strMessage, DialogButtonsOk, Me.Text, CustomDialogIcons.Warning)
+                MyMessage.Show(strMessage, gstrMyTitle, Me.Text, CustomDialogIcons.Warning)
                 txtTradeVol.Focus()
                 Return
             End If
@@ -232,7 +232,7 @@ Partial Public Class frmUserAlerts
         End If
 
         If Not strMessage.Trim() = General_OLD.fn._A() Then
-            MyMessage.Show(strMessage, DialogButtonsOk, Me.Text, CustomDialogIcons.Warning)
+            MyMessage.Show(strMessage, gstrMyTitle, Me.Text, CustomDialogIcons.Warning)
             Return
         End If
 
@@ -253,7 +253,7 @@ Partial Public Class frmUserAlerts
                 Alerts.AlertEdited(mintAlertID)
             End If
         Catch ex As Exception
-            MyMessage.Show(ex.Message, DialogButtonsOk, Me.Text, CustomDialogIcons.Warning)
+            MyMessage.Show(ex.Message, gstrMyTitle, Me.Text, CustomDialogIcons.Warning)
             Me.Cursor = Cursors.Default
             Return
         End Try

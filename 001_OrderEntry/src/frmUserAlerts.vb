@@ -323,7 +323,7 @@ Partial Public Class frmUserAlerts
             mobjUserAlertDetail = m_objUserAlert
 
             If m_objUserAlert.getField(0, 0) <> 0 Then
-                MyMessage.Show(m_objUserAlert.getField(0, 1), oApplication, Me.Text, CustomDialogIcons.Information)
+                MyMessage.Show(m_objUserAlert.getField(0, 1), gstrMyTitle, Me.Text, CustomDialogIcons.Information)
                 Exit Sub
             End If
 

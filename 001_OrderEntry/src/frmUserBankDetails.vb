@@ -40,9 +40,9 @@ Public Class frmUserBankDetails
         cmbStatus.Items.Add(USER_BANKDETAILS_STATUS_InActive)
         cmbStatus.Items.Add(USER_BANKDETAILS_STATUS_Suspended)
         Try
-            responseString = Send(MODULE_NAME_SEARCH_BROKERBANK, REQ_RESPONSE_ARR, REQ_DATA_SET, False, Nothing, False, "")
+            responseString = GetDataFromServer(MODULE_NAME_SEARCH_BROKERBANK, REQ_RESPONSE_ARR, REQ_DATA_SET, False, Nothing, False, "")
         Catch ex As Exception
-            MyMessage.Show(ex.Message, MessageLoginDetails, Text, CustomDialogIcons.Error)
+            MyMessage.Show(ex.Message, gstrMyTitle, Text, CustomDialogIcons.Error)
         End Try
 
         RecordSplitter = New RecordHelper(responseString)
@@ -140,7 +140,7 @@ Public Class frmUserBankDetails
 #Region "Edit User Bank Details"
     Private Sub btnEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEdit.Click
         If lvwUserBankDetails.SelectedItems.Count = 0 Then
-            MyMessage.Show(NoSelection, MessageLoginDetails, Text, CustomDialogIcons.Error)
+            MyMessage.Show(NoSelection, gstrMyTitle, Text, CustomDialogIcons.Error)
             Exit Sub
         End If
         Dim BackOfficeId As String
@@ -185,9 +185,9 @@ Public Class frmUserBankDetails
         Dim responseString As String = ""
 
         Try
-            responseString = Send(REQUEST_REPORTS_USERBANKDETAILS, Header, Data, False, Nothing, False, "")
+            responseString = GetDataFromServer(REQUEST_REPORTS_USERBANKDETAILS, Header, Data, False, Nothing, False, "")
         Catch ex As Exception
-            MyMessage.Show(ex.Message, MessageLoginDetails, Text, CustomDialogIcons.Error)
+            MyMessage.Show(ex.Message, gstrMyTitle, Text, CustomDialogIcons.Error)
         End Try
         ' The first character is the result flag. On failure the message runs from index 2 up to
         ' the next CRLF, or to the end when none follows; for "F|Bad id" plus CRLF plus more, only
@@ -200,7 +200,7 @@ Public Class frmUserBankDetails
             If intret <= 0 Then
                 intret = responseString.Length()
             End If
-            MyMessage.Show(responseString.Substring(2, intret - 2).ToString, MessageLoginDetails, Text, CustomDialogIcons.Error)
+            MyMessage.Show(responseString.Substring(2, intret - 2).ToString, gstrMyTitle, Text, CustomDialogIcons.Error)
         End If
         'Keep control on the grid after search response handled
         If lvwUserBankDetails.Items.Count > 0 Then

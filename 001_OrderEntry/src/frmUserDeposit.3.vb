@@ -222,7 +222,7 @@ Partial Public Class frmUserDeposit
                     arrValue(1) = BackOfficeIdVal.Trim
                 End If
                 ' m_Callback is passed as the handler for the server's reply.
-                AccessWebserver(Constants.UserDepositBean.SERVLET_NAME_USERDEPOSIT_PREEDIT, arrString, arrValue, False, m_Callback, False, a.fn.퀈())
+                GetDataFromServer(Constants.UserDepositBean.SERVLET_NAME_USERDEPOSIT_PREEDIT, arrString, arrValue, False, m_Callback, False, a.fn.퀈())
 
             Else
                 txtAssignedUser.SetTxtBackOfficeId = m_BackOfficeId
@@ -237,7 +237,7 @@ Partial Public Class frmUserDeposit
 
         Catch eLoad As Exception
             ' Errors during load are shown, and the labels below are still set.
-            MyMessage.Show(eLoad.Message, APPLICATION_NAME, Text, CustomDialogIcons.cdiError)
+            MyMessage.Show(eLoad.Message, gstrMyTitle, Text, CustomDialogIcons.cdiError)
         End Try
         lblDepositLimit.Text = a.fn.큆퀝()
         lblDefAutoPurchase.Text = a.fn.큆퀠()
@@ -291,7 +291,7 @@ Partial Public Class frmUserDeposit
                     ' non-numeric count throws and is only logged.
                     objHelper = New RecordHelper(stream.Substring(0, stream.LastIndexOf(a.fn.퀫퀕())))
                     If CInt(objHelper.getField(0, 0)) > 0 Then
-                        ShowMessage(Me, objHelper.getField(0, 1), APPLICATION_NAME, Text, MessageBoxIcon.Information)
+                        ShowMessage(Me, objHelper.getField(0, 1), gstrMyTitle, Text, MessageBoxIcon.Information)
                     Else
                         m_Helper = New RecordHelper(stream)
 

@@ -66,7 +66,7 @@ Partial Public Class frmUserDeposit
     Private Sub setWheelSupport(ByVal txtControl As System.Windows.Forms.TextBox, ByVal intMax As Integer)
 
         If txtControl.Text.Length > intMax Then
-            CommonDialog.MyMessage.Show(GI_MSG_X_MUST_BE_LESS_THAN, My_Text, Text, CommonDialog.CustomDialogIcons.Information)
+            CommonDialog.MyMessage.Show(GI_MSG_X_MUST_BE_LESS_THAN, gstrMyTitle, Text, CommonDialog.CustomDialogIcons.Information)
             Exit Sub
         End If
     End Sub

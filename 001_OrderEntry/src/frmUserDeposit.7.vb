@@ -34,7 +34,7 @@ Partial Public Class frmUserDeposit
         Dim lv_length2 As Integer
         ' Nothing is sent unless the sub-user has a back-office id.
         If GetSubUserBean.SubUserBackOfficeId.Trim().Length = 0 Then
-            MyMessage.Show(MessageConstants.ENTER_BACK_OFFICE_ID, PARAMETER_ID, Me.Text, CustomDialogIcons.MSG_ICON_STOP)
+            MyMessage.Show(MessageConstants.ENTER_BACK_OFFICE_ID, gstrMyTitle, Me.Text, CustomDialogIcons.MSG_ICON_STOP)
             Exit Sub
         End If
         ' In add mode the save is refused when every text box is blank. Only controls placed
@@ -52,7 +52,7 @@ Partial Public Class frmUserDeposit
             Next
 
             If lv_i = lv_k Then
-                MyMessage.Show(MessageConstants.ENTER_KEY_VALUE, MessageConstants.EMPTY, Me.Text, CustomDialogIcons.MSG_ICON_STOP)
+                MyMessage.Show(MessageConstants.ENTER_KEY_VALUE, gstrMyTitle, Me.Text, CustomDialogIcons.MSG_ICON_STOP)
                 Exit Sub
             End If
         End If
@@ -87,7 +87,7 @@ Partial Public Class frmUserDeposit
             MessageConstants.DOT) = -1, IIf(DirectCast(txtSymbolQ(lv_currentIndex), TextBox).Text = MessageConstants.EMPTY _
             , 0, DirectCast(txtSymbolQ(lv_currentIndex), TextBox).Text.Length), DirectCast(txtSymbolQ(lv_currentIndex), TextBox).Text.IndexOf(
             MessageConstants.DOT))).Length >= 12) Then
-            MyMessage.Show(MessageConstants.INVALID_VALUE, MessageConstants.EMPTY, Me.Text, CustomDialogIcons.MSG_ICON_STOP)
+            MyMessage.Show(MessageConstants.INVALID_VALUE, gstrMyTitle, Me.Text, CustomDialogIcons.MSG_ICON_STOP)
             Exit Sub
         End If
 
@@ -98,7 +98,7 @@ Partial Public Class frmUserDeposit
            Or DirectCast(txtAdhocDepositQ(lv_currentIndex), TextBox).Text.Trim = NULLABLE_STRING _
            Or DirectCast(txtAmount1Q(lv_currentIndex), TextBox).Text.Trim = NULLABLE_STRING _
            Or DirectCast(txtValidTillQ(lv_currentIndex), TextBox).Text.Trim = NULLABLE_STRING) Then
-            MyMessage.Show(MessageConstants.NULLABLE_FIELD, MessageConstants.EMPTY, Me.Text, CustomDialogIcons.MSG_ICON_STOP)
+            MyMessage.Show(MessageConstants.NULLABLE_FIELD, gstrMyTitle, Me.Text, CustomDialogIcons.MSG_ICON_STOP)
             Exit Sub
         End If
         ' A lone dot passes the length check, but Val(".") gives 0, so it would be sent as zero;
@@ -108,7 +108,7 @@ Partial Public Class frmUserDeposit
            Or DirectCast(txtAdhocDepositQ(lv_currentIndex), TextBox).Text.Trim = MessageConstants.DOT _
            Or DirectCast(txtAmount1Q(lv_currentIndex), TextBox).Text.Trim = MessageConstants.DOT _
            Or DirectCast(txtValidTillQ(lv_currentIndex), TextBox).Text.Trim = MessageConstants.DOT) Then
-            MyMessage.Show(MessageConstants.INVALID_VALUE, MessageConstants.EMPTY, Me.Text, CustomDialogIcons.MSG_ICON_STOP)
+            MyMessage.Show(MessageConstants.INVALID_VALUE, gstrMyTitle, Me.Text, CustomDialogIcons.MSG_ICON_STOP)
             Exit Sub
         End If
         ' With the MtM factor enabled, Amount1 and Amount2 must both be filled or both be empty,
@@ -118,7 +118,7 @@ Partial Public Class frmUserDeposit
             If (Not (txtAmount1Q(lv_currentIndex) Is Nothing And txtAmount2Q(lv_currentIndex) Is Nothing)) Then
                 If (DirectCast(txtAmount1Q(lv_currentIndex), TextBox).Text.Trim <> MessageConstants.EMPTY Or DirectCast(txtAmount2Q(lv_currentIndex), TextBox).Text.Trim <> MessageConstants.EMPTY) Then
                     If (DirectCast(txtAmount1Q(lv_currentIndex), TextBox).Text.Trim = MessageConstants.EMPTY And DirectCast(txtAmount2Q(lv_currentIndex), TextBox).Text.Trim <> MessageConstants.EMPTY Or DirectCast(txtAmount1Q(lv_currentIndex), TextBox).Text.Trim <> MessageConstants.EMPTY And DirectCast(txtAmount2Q(lv_currentIndex), TextBox).Text.Trim = MessageConstants.EMPTY) Then
-                        MyMessage.Show(MessageConstants.ENTER_BOTH_FIELDS, MessageConstants.EMPTY, Me.Text, CustomDialogIcons.MSG_ICON_STOP)
+                        MyMessage.Show(MessageConstants.ENTER_BOTH_FIELDS, gstrMyTitle, Me.Text, CustomDialogIcons.MSG_ICON_STOP)
                         If (DirectCast(txtAmount1Q(lv_currentIndex), TextBox).Text.Trim = MessageConstants.EMPTY) Then
                             DirectCast(txtAmount1Q(lv_currentIndex), Control).Focus()
                         End If
@@ -127,7 +127,7 @@ Partial Public Class frmUserDeposit
                         End If
                         Exit Sub
                     ElseIf (Not (DirectCast(txtAmount1Q(lv_currentIndex), TextBox).Text.Trim = 0) And DirectCast(txtAmount2Q(lv_currentIndex), TextBox).Text.Trim = MessageConstants.EMPTY) Then
-                        MyMessage.Show(MessageConstants.ENTER_BOTH_FIELDS, MessageConstants.EMPTY, Me.Text, CustomDialogIcons.MSG_ICON_STOP)
+                        MyMessage.Show(MessageConstants.ENTER_BOTH_FIELDS, gstrMyTitle, Me.Text, CustomDialogIcons.MSG_ICON_STOP)
                         If (DirectCast(txtAmount2Q(lv_currentIndex), TextBox).Text.Trim = MessageConstants.EMPTY) Then
                             DirectCast(txtAmount2Q(lv_currentIndex), Control).Focus()
                         End If
@@ -135,7 +135,7 @@ Partial Public Class frmUserDeposit
                     End If
                 End If
             Else
-                MyMessage.Show(MessageConstants.ENTER_BOTH_FIELDS, MessageConstants.EMPTY, Me.Text, CustomDialogIcons.MSG_ICON_STOP)
+                MyMessage.Show(MessageConstants.ENTER_BOTH_FIELDS, gstrMyTitle, Me.Text, CustomDialogIcons.MSG_ICON_STOP)
                 Exit Sub
             End If
         End If
@@ -479,7 +479,7 @@ Partial Public Class frmUserDeposit
                         MessageConstants.DOT) = -1, IIf(DirectCast(txtSymbol(i), TextBox).Text = MessageConstants.EMPTY _
                         , 0, DirectCast(txtSymbol(i), TextBox).Text.Length), DirectCast(txtSymbol(i), TextBox).Text.IndexOf(
                         MessageConstants.DOT))).Length >= 12) Then
-                    MyMessage.Show(MessageConstants.INVALID_VALUE, MessageConstants.EMPTY, Me.Text, CustomDialogIcons.MSG_ICON_STOP)
+                    MyMessage.Show(MessageConstants.INVALID_VALUE, gstrMyTitle, Me.Text, CustomDialogIcons.MSG_ICON_STOP)
                     Exit Sub
                 End If
 
@@ -491,7 +491,7 @@ Partial Public Class frmUserDeposit
                         Or DirectCast(txtMtMfractor(i), TextBox).Text.Trim = NULLABLE_STRING _
                         Or DirectCast(txtValidTill(i), TextBox).Text.Trim = NULLABLE_STRING) Then
 
-                    MyMessage.Show(MessageConstants.NULLABLE_FIELD, MessageConstants.EMPTY, Me.Text, CustomDialogIcons.MSG_ICON_STOP)
+                    MyMessage.Show(MessageConstants.NULLABLE_FIELD, gstrMyTitle, Me.Text, CustomDialogIcons.MSG_ICON_STOP)
                     Exit Sub
                 End If
 
@@ -501,7 +501,7 @@ Partial Public Class frmUserDeposit
                         Or DirectCast(txtMtMfractor(i), TextBox).Text.Trim = MessageConstants.DOT _
                         Or DirectCast(txtValidTill(i), TextBox).Text.Trim = MessageConstants.DOT) Then
 
-                    MyMessage.Show(MessageConstants.INVALID_VALUE, MessageConstants.EMPTY, Me.Text, CustomDialogIcons.MSG_ICON_STOP)
+                    MyMessage.Show(MessageConstants.INVALID_VALUE, gstrMyTitle, Me.Text, CustomDialogIcons.MSG_ICON_STOP)
                     Exit Sub
                 End If
 
@@ -511,7 +511,7 @@ Partial Public Class frmUserDeposit
                     If (Not (txtAmount2(i) Is Nothing And txtMtMfractor(i) Is Nothing)) Then
                         If (DirectCast(txtMtMfractor(i), TextBox).Text.Trim <> MessageConstants.EMPTY Or DirectCast(txtAmount2(i), TextBox).Text.Trim <> MessageConstants.EMPTY) Then
                             If (DirectCast(txtMtMfractor(i), TextBox).Text.Trim = MessageConstants.EMPTY And DirectCast(txtAmount2(i), TextBox).Text.Trim <> MessageConstants.EMPTY Or DirectCast(txtMtMfractor(i), TextBox).Text.Trim <> MessageConstants.EMPTY And DirectCast(txtAmount2(i), TextBox).Text.Trim = MessageConstants.EMPTY) Then
-                                MyMessage.Show(MessageConstants.ENTER_BOTH_FIELDS, MessageConstants.EMPTY, Me.Text, CustomDialogIcons.MSG_ICON_STOP)
+                                MyMessage.Show(MessageConstants.ENTER_BOTH_FIELDS, gstrMyTitle, Me.Text, CustomDialogIcons.MSG_ICON_STOP)
                                 If (DirectCast(txtMtMfractor(i), TextBox).Text.Trim = MessageConstants.EMPTY) Then
                                     DirectCast(txtMtMfractor(i), Control).Focus()
                                 End If
@@ -520,7 +520,7 @@ Partial Public Class frmUserDeposit
                                 End If
                                 Exit Sub
                             ElseIf (Not (DirectCast(txtMtMfractor(i), TextBox).Text.Trim = 0) And DirectCast(txtAmount2(i), TextBox).Text.Trim = MessageConstants.EMPTY) Then
-                                MyMessage.Show(MessageConstants.ENTER_BOTH_FIELDS, MessageConstants.EMPTY, Me.Text, CustomDialogIcons.MSG_ICON_STOP)
+                                MyMessage.Show(MessageConstants.ENTER_BOTH_FIELDS, gstrMyTitle, Me.Text, CustomDialogIcons.MSG_ICON_STOP)
                                 If (DirectCast(txtAmount2(i), TextBox).Text.Trim = MessageConstants.EMPTY) Then
                                     DirectCast(txtAmount2(i), Control).Focus()
                                 End If
@@ -529,7 +529,7 @@ Partial Public Class frmUserDeposit
 
                         End If
                     Else
-                        MyMessage.Show(MessageConstants.ENTER_BOTH_FIELDS, MessageConstants.EMPTY, Me.Text, CustomDialogIcons.MSG_ICON_STOP)
+                        MyMessage.Show(MessageConstants.ENTER_BOTH_FIELDS, gstrMyTitle, Me.Text, CustomDialogIcons.MSG_ICON_STOP)
                         Exit Sub
                     End If
 
@@ -646,26 +646,26 @@ Partial Public Class frmUserDeposit
             ' Both modes call the same edit servlet with the same arguments; the mode changes only
             ' the success message.
             If (userRights = Constants.General.ADD_MODE) Then
-                lv_responseString = UIUtils.SendRequestToServer(UserDepositBean.SERVLET_NAME_USERDEPOSIT_EDIT, lv_dataFiledName, lv_dataVal, False, Nothing, False, MessageConstants.EMPTY)
+                lv_responseString = GetDataFromServer(UserDepositBean.SERVLET_NAME_USERDEPOSIT_EDIT, lv_dataFiledName, lv_dataVal, False, Nothing, False, MessageConstants.EMPTY)
             Else
-                lv_responseString = UIUtils.SendRequestToServer(UserDepositBean.SERVLET_NAME_USERDEPOSIT_EDIT, lv_dataFiledName, lv_dataVal, False, Nothing, False, MessageConstants.EMPTY)
+                lv_responseString = GetDataFromServer(UserDepositBean.SERVLET_NAME_USERDEPOSIT_EDIT, lv_dataFiledName, lv_dataVal, False, Nothing, False, MessageConstants.EMPTY)
             End If
 
         Catch ex As Exception
             ' A failed request leaves the form open, so the entries can be sent again.
-            MyMessage.Show(ex.Message, PARAMETER_ID, Me.Text, CustomDialogIcons.MSG_ICON_ERROR)
+            MyMessage.Show(ex.Message, gstrMyTitle, Me.Text, CustomDialogIcons.MSG_ICON_ERROR)
             Exit Sub
         End Try
         ' The reply is "flag|text", and on failure the part after the first "|" is shown. A
         ' non-success reply must therefore contain a "|".
         lv_tokens2 = lv_responseString.Split("|"c)
         If (lv_tokens2(0) <> Constants.General.SUCCESS_FLAG) Then
-            MyMessage.Show(lv_tokens2(1).ToString, PARAMETER_ID, Me.Text, CustomDialogIcons.MSG_ICON_STOP)
+            MyMessage.Show(lv_tokens2(1).ToString, gstrMyTitle, Me.Text, CustomDialogIcons.MSG_ICON_STOP)
         Else
             If userRights = Constants.General.ADD_MODE Then
-                MyMessage.Show(HTTPMessageBank.Msg_recordAddSucess, PARAMETER_ID, Me.Text, CustomDialogIcons.MSG_ICON_STOP)
+                MyMessage.Show(HTTPMessageBank.Msg_recordAddSucess, gstrMyTitle, Me.Text, CustomDialogIcons.MSG_ICON_STOP)
             Else
-                MyMessage.Show(HTTPMessageBank.Msg_recordChangeSucess, PARAMETER_ID, Me.Text, CustomDialogIcons.MSG_ICON_STOP)
+                MyMessage.Show(HTTPMessageBank.Msg_recordChangeSucess, gstrMyTitle, Me.Text, CustomDialogIcons.MSG_ICON_STOP)
 
             End If
             ' The event is raised before Close, so handlers run while this form is still open.

@@ -236,35 +236,35 @@ Public Class frmUserExchangeIdentifier
         segmentId = UtilityEMS.GetSegmentId(cmbSegment)
 
         If txtUserId.Text = Constants.General.NONE Then
-            MyMessage.Show(Constants.UserExchangeIdentifier.SELECT_VENDORCODE_MESSAGE, MDIFormRef, MyBase.Text, CustomDialogIcons.Information)
+            MyMessage.Show(Constants.UserExchangeIdentifier.SELECT_VENDORCODE_MESSAGE, gstrMyTitle, MyBase.Text, CustomDialogIcons.Information)
             txtUserId.Select()
             Exit Sub
         End If
         If txtBrokerId.Text = Constants.General.NONE Then
-            MyMessage.Show(Constants.UserExchangeIdentifier.SELECT_BROKER_MESSAGE, MDIFormRef, MyBase.Text, CustomDialogIcons.Information)
+            MyMessage.Show(Constants.UserExchangeIdentifier.SELECT_BROKER_MESSAGE, gstrMyTitle, MyBase.Text, CustomDialogIcons.Information)
             txtBrokerId.Select()
             Exit Sub
         End If
         If txtTraderID.Text = Constants.General.NONE Then
-            MyMessage.Show(Constants.UserExchangeIdentifier.SELECT_TRADER_MESSAGE, MDIFormRef, MyBase.Text, CustomDialogIcons.Information)
+            MyMessage.Show(Constants.UserExchangeIdentifier.SELECT_TRADER_MESSAGE, gstrMyTitle, MyBase.Text, CustomDialogIcons.Information)
             txtTraderID.Select()
             Exit Sub
         End If
 
         ' With MaxLength 6, the pincode must be exactly 6 digits.
         If txtPincode.Text = Constants.General.NONE Then
-            MyMessage.Show(Constants.UserExchangeIdentifier.PINCODE_EMPTY, MDIFormRef, MyBase.Text, CustomDialogIcons.Information)
+            MyMessage.Show(Constants.UserExchangeIdentifier.PINCODE_EMPTY, gstrMyTitle, MyBase.Text, CustomDialogIcons.Information)
             txtPincode.Select()
             Exit Sub
 
         ElseIf txtPincode.Text.Length < 6 Then
-            MyMessage.Show(Constants.UserExchangeIdentifier.PINCODE_MINIMUM_LENGTH, MDIFormRef, MyBase.Text, CustomDialogIcons.Information)
+            MyMessage.Show(Constants.UserExchangeIdentifier.PINCODE_MINIMUM_LENGTH, gstrMyTitle, MyBase.Text, CustomDialogIcons.Information)
             txtPincode.Select()
             Exit Sub
         End If
 
         If txtBrCode.Text = Constants.General.NONE Then
-            MyMessage.Show(Constants.UserExchangeIdentifier.BRCODE_EMPTY, MDIFormRef, MyBase.Text, CustomDialogIcons.Information)
+            MyMessage.Show(Constants.UserExchangeIdentifier.BRCODE_EMPTY, gstrMyTitle, MyBase.Text, CustomDialogIcons.Information)
             txtBrCode.Select()
             Exit Sub
         End If
@@ -272,24 +272,24 @@ Public Class frmUserExchangeIdentifier
         ' 4 for every other exchange.
         If txtBrCode.Text.Length < 4 Then
             If cmbExchange.Text = Constants.General.EX_ZALVITRO OrElse cmbExchange.Text = Constants.General.EX_USE Then
-                MyMessage.Show(Constants.UserExchangeIdentifier.MIN_VALUE_FOR_ZALVITRO_BROKER, MDIFormRef, MyBase.Text, CustomDialogIcons.Information)
+                MyMessage.Show(Constants.UserExchangeIdentifier.MIN_VALUE_FOR_ZALVITRO_BROKER, gstrMyTitle, MyBase.Text, CustomDialogIcons.Information)
                 txtBrCode.Select()
                 Exit Sub
             End If
         ElseIf txtBrCode.Text.Length = 4 Then
             If cmbExchange.Text <> Constants.General.EX_ZALVITRO AndAlso cmbExchange.Text <> Constants.General.EX_USE Then
-                MyMessage.Show(Constants.UserExchangeIdentifier.NO_4_DIGIT_FOR_OTHER_EXC, MDIFormRef, MyBase.Text, CustomDialogIcons.Information)
+                MyMessage.Show(Constants.UserExchangeIdentifier.NO_4_DIGIT_FOR_OTHER_EXC, gstrMyTitle, MyBase.Text, CustomDialogIcons.Information)
                 txtBrCode.Select()
                 Exit Sub
             End If
         End If
         ' With MaxLength 3, the terminal id must be exactly 3 digits.
         If txtTerminalID.Text = Constants.General.NONE Then
-            MyMessage.Show(Constants.UserExchangeIdentifier.PROGRAMCODE_EMPTY, MDIFormRef, MyBase.Text, CustomDialogIcons.Information)
+            MyMessage.Show(Constants.UserExchangeIdentifier.PROGRAMCODE_EMPTY, gstrMyTitle, MyBase.Text, CustomDialogIcons.Information)
             txtTerminalID.Select()
             Exit Sub
         ElseIf txtTerminalID.Text.Length < 3 Then
-            MyMessage.Show(Constants.UserExchangeIdentifier.MINIMUM_DIGIT_FOR_PROGRAM_CODE, MDIFormRef, MyBase.Text, CustomDialogIcons.Information)
+            MyMessage.Show(Constants.UserExchangeIdentifier.MINIMUM_DIGIT_FOR_PROGRAM_CODE, gstrMyTitle, MyBase.Text, CustomDialogIcons.Information)
             txtTerminalID.Select()
             Exit Sub
         Else
@@ -297,7 +297,7 @@ Public Class frmUserExchangeIdentifier
             ' it out.
             If exchangeId <> Constants.General.EX_NCDEX_VALUE Then
                 If txtPrgCode.Text = Constants.General.NONE Then
-                    MyMessage.Show(Constants.UserExchangeIdentifier.VENDOR_NEEDS_PRG_CODE, MDIFormRef, MyBase.Text, CustomDialogIcons.Information)
+                    MyMessage.Show(Constants.UserExchangeIdentifier.VENDOR_NEEDS_PRG_CODE, gstrMyTitle, MyBase.Text, CustomDialogIcons.Information)
                     txtPrgCode.Select()
                     Exit Sub
                 End If
@@ -327,16 +327,16 @@ Public Class frmUserExchangeIdentifier
                     ReDim Preserve strFields(m_objRecord.getRecord(Constants.General.ROW_COLUMN_NAME).Length + 2)
                     ReDim Preserve strValues(m_objRecord.getRecord(Constants.General.ROW_COLUMN_NAME).Length + 2)
 
-                    m_retVal = SendRequest(Constants.UserConstants.URL_EDIT_EXCHANGEIDENTIFIER, strFields, strValues, False, Nothing, False, Constants.General.NONE)
+                    m_retVal = GetDataFromServer(Constants.UserConstants.URL_EDIT_EXCHANGEIDENTIFIER, strFields, strValues, False, Nothing, False, Constants.General.NONE)
 
                     ' The reply is "flag|message". A reply with no "|" makes splitdata(1) throw,
                     ' and the catch below reports it.
                     splitdata = m_retVal.Split(New Char() {"|"c})
 
                     If splitdata(0) = Constants.General.SUCCESS_FLAG Then
-                        MyMessage.Show(splitdata(1), MDIFormRef, MyBase.Text, CustomDialogIcons.Information)
+                        MyMessage.Show(splitdata(1), gstrMyTitle, MyBase.Text, CustomDialogIcons.Information)
                     Else
-                        MyMessage.Show(splitdata(1), MDIFormRef, MyBase.Text, CustomDialogIcons.Information)
+                        MyMessage.Show(splitdata(1), gstrMyTitle, MyBase.Text, CustomDialogIcons.Information)
                     End If
 
                     ' ClearData leaves txtUserId, so the refresh that follows lists that user's
@@ -348,7 +348,7 @@ Public Class frmUserExchangeIdentifier
                 Catch ex As Exception
                     'error in updating
 
-                    MyMessage.Show(ex.Message, MDIFormRef, MyBase.Text, CustomDialogIcons.Error)
+                    MyMessage.Show(ex.Message, gstrMyTitle, MyBase.Text, CustomDialogIcons.Error)
                 End Try
 
             Finally
@@ -388,14 +388,14 @@ Public Class frmUserExchangeIdentifier
             Try
 
                 Try
-                    m_retVal = SendRequest(Constants.UserConstants.URL_ADD_EXCHANGEIDENTIFIER, strFields, strValues, False, Nothing, False, Constants.General.NONE)
+                    m_retVal = GetDataFromServer(Constants.UserConstants.URL_ADD_EXCHANGEIDENTIFIER, strFields, strValues, False, Nothing, False, Constants.General.NONE)
 
                     splitdata = m_retVal.Split(New Char() {"|"c})
 
                     If splitdata(0) = Constants.General.SUCCESS_FLAG Then
-                        MyMessage.Show(splitdata(1), MDIFormRef, MyBase.Text, CustomDialogIcons.Information)
+                        MyMessage.Show(splitdata(1), gstrMyTitle, MyBase.Text, CustomDialogIcons.Information)
                     Else
-                        MyMessage.Show(splitdata(1), MDIFormRef, MyBase.Text, CustomDialogIcons.Error)
+                        MyMessage.Show(splitdata(1), gstrMyTitle, MyBase.Text, CustomDialogIcons.Error)
                     End If
 
                     ClearData()
@@ -404,7 +404,7 @@ Public Class frmUserExchangeIdentifier
 
                 Catch ex As Exception
                     'error in adding
-                    MyMessage.Show(ex.Message, MDIFormRef, MyBase.Text, CustomDialogIcons.Error)
+                    MyMessage.Show(ex.Message, gstrMyTitle, MyBase.Text, CustomDialogIcons.Error)
                 End Try
 
             Finally
@@ -492,7 +492,7 @@ Public Class frmUserExchangeIdentifier
 
             Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
 
-            Dim strFindresponse As String = SendRequest(Constants.UserConstants.URL_LIST_EXCHANGEIDENTIFIER, m_SearchParams, m_SearchValues, False, Nothing, False, Constants.General.NONE)
+            Dim strFindresponse As String = GetDataFromServer(Constants.UserConstants.URL_LIST_EXCHANGEIDENTIFIER, m_SearchParams, m_SearchValues, False, Nothing, False, Constants.General.NONE)
 
             ctlExchangeIdentifier.Items.Clear()
 
@@ -503,7 +503,7 @@ Public Class frmUserExchangeIdentifier
             If Convert.ToInt16(findresultArray.getField(0, 0)) > 0 Then
 
                 Me.Cursor = System.Windows.Forms.Cursors.Default
-                MyMessage.Show(findresultArray.getField(0, 1), MDIFormRef, MyBase.Text, CustomDialogIcons.Error)
+                MyMessage.Show(findresultArray.getField(0, 1), gstrMyTitle, MyBase.Text, CustomDialogIcons.Error)
 
             Else
                 ctlExchangeIdentifier.SetMessage(findresultArray)
@@ -516,7 +516,7 @@ Public Class frmUserExchangeIdentifier
         Catch ex As Exception
             Me.Cursor = System.Windows.Forms.Cursors.Default
 
-            MyMessage.Show("Error loading records" & ex.Message & Constants.General.GENERIC_ERROR_MESSAGE, MDIFormRef, MyBase.Text, CustomDialogIcons.Error)
+            MyMessage.Show("Error loading records" & ex.Message & Constants.General.GENERIC_ERROR_MESSAGE, gstrMyTitle, MyBase.Text, CustomDialogIcons.Error)
 
         End Try
 
@@ -736,14 +736,14 @@ Public Class frmUserExchangeIdentifier
         End If
 
         If ctlExchangeIdentifier.SelectedItems.Count = 0 Then
-            MyMessage.Show(Constants.EMS.PLEASE_SELECT_ITEM_TO_DELETE, MDIFormRef, GUI.Constants.MY_TITLE, CustomDialogIcons.Information)
+            MyMessage.Show(Constants.EMS.PLEASE_SELECT_ITEM_TO_DELETE, gstrMyTitle, GUI.Constants.MY_TITLE, CustomDialogIcons.Information)
             Return
         End If
 
 
         'ask for confirmation to delete
 
-        If MyMessage.Show(Constants.General.DELETE_WARNING_MESSSAGE, MDIFormRef, MyBase.Text, CustomDialogButtons.YesNo, CustomDialogIcons.Warning) <> CustomDialogResults.Yes Then
+        If MyMessage.Show(Constants.General.DELETE_WARNING_MESSSAGE, gstrMyTitle, MyBase.Text, CustomDialogButtons.YesNo, CustomDialogIcons.Warning) <> CustomDialogResults.Yes Then
             Exit Sub
 
         Else
@@ -753,10 +753,10 @@ Public Class frmUserExchangeIdentifier
                 ' The first column of the list row holds the identifier id sent to the server.
                 strDeleteValues(0) = ctlExchangeIdentifier.SelectedItems(0).Text
 
-                strResponse = SendRequest(Constants.UserExchangeIdentifier.SERVLET_NAME_DELETE_EXCHANGEiDENTIFIER, strDeleteFields, strDeleteValues, False, Nothing, False, Constants.General.NONE)
+                strResponse = GetDataFromServer(Constants.UserExchangeIdentifier.SERVLET_NAME_DELETE_EXCHANGEiDENTIFIER, strDeleteFields, strDeleteValues, False, Nothing, False, Constants.General.NONE)
 
             Catch ex As Exception
-                MyMessage.Show(ex.Message, MDIFormRef, GUI.Constants.MY_TITLE, CustomDialogIcons.Error)
+                MyMessage.Show(ex.Message, gstrMyTitle, GUI.Constants.MY_TITLE, CustomDialogIcons.Error)
                 Return
             End Try
 
@@ -769,7 +769,7 @@ Public Class frmUserExchangeIdentifier
                 btnFind_Click(Me, New System.EventArgs())
 
             Else
-                MyMessage.Show(objRecord.getField(0, 1), MDIFormRef, GUI.Constants.MY_TITLE, CustomDialogIcons.Error)
+                MyMessage.Show(objRecord.getField(0, 1), gstrMyTitle, GUI.Constants.MY_TITLE, CustomDialogIcons.Error)
             End If
 
         End If
@@ -873,7 +873,7 @@ Public Class frmUserExchangeIdentifier
                 strFields(0) = Constants.UserExchangeIdentifier.f_Id
                 strValues(0) = ctlExchangeIdentifier.SelectedItems(0).SubItems(0).Text
 
-                strResponse = SendRequest(Constants.UserConstants.URL_PRE_EDIT_EXCHANGEIDENTIFIER, strFields, strValues, False, Nothing, False, Constants.General.NONE)
+                strResponse = GetDataFromServer(Constants.UserConstants.URL_PRE_EDIT_EXCHANGEIDENTIFIER, strFields, strValues, False, Nothing, False, Constants.General.NONE)
 
                 ' m_objRecord is kept only when the load succeeds. Otherwise it is reset to
                 ' Nothing, so Save adds instead of editing.
@@ -882,7 +882,7 @@ Public Class frmUserExchangeIdentifier
                 If m_objRecord.getField(0, 0) = Constants.General.SUCCESS_FLAG Then
                     PopulateFields()
                 Else
-                    MyMessage.Show(m_objRecord.getField(0, 1), MDIFormRef, MyBase.Text, CustomDialogIcons.Information)
+                    MyMessage.Show(m_objRecord.getField(0, 1), gstrMyTitle, MyBase.Text, CustomDialogIcons.Information)
                     m_objRecord = Nothing
                     EditMode(False)
                 End If

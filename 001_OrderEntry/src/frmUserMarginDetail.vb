@@ -92,7 +92,7 @@ Public Class frmUserMarginDetail
             RH = New HTTPHelper.ResponseReturned(AddressOf ProcessResponse)
             'We pass the arguments as arrays
             'They are serialized and deserialized at the back end
-            MakeHTTPPOSTRequest(Constants.RequestFunction.GDlist_onlinemardetFunc, strAccountDetails, strAccountKey, False, RH, False, "")
+            GetDataFromServer(Constants.RequestFunction.GDlist_onlinemardetFunc, strAccountDetails, strAccountKey, False, RH, False, "")
             ' The button stays disabled until the Finally block in ProcessResponse re-enables it,
             ' so the button cannot start a second request while one is pending.
             btnRefresh.Enabled = False
@@ -100,7 +100,7 @@ Public Class frmUserMarginDetail
             Return True
         Catch ex As Exception
             Me.Cursor = Cursors.Default
-            MyMessage.Show(ex.Message, MSG_HEADER_ERROR, Text, CommonDialog.CustomDialogIcons.CDIcon_Error)
+            MyMessage.Show(ex.Message, gstrMyTitle, Text, CommonDialog.CustomDialogIcons.CDIcon_Error)
             btnRefresh.Enabled = True
             Return False
         End Try
@@ -132,7 +132,7 @@ Public Class frmUserMarginDetail
                 ' text shown. Both lists are emptied so no earlier data stays visible.
                 If (CType(recordAccounts.getField(0, 0), Integer) > 0) Then
                     Me.Cursor = Cursors.Default
-                    MyMessage.Show(recordAccounts.getField(0, 1), MSG_HEADER_ERROR, Text, CommonDialog.CustomDialogIcons.CDIcon_Information)
+                    MyMessage.Show(recordAccounts.getField(0, 1), gstrMyTitle, Text, CommonDialog.CustomDialogIcons.CDIcon_Information)
                     Me.lvwDepositDetails.Items.Clear()
                     Me.lvwMarginDetails.Items.Clear()
                     Exit Sub 'if error code is greator than zero
@@ -196,7 +196,7 @@ Public Class frmUserMarginDetail
                 RowHighLight()
             Catch ex As Exception
                 Me.Cursor = Cursors.Default
-                MyMessage.Show(ex.Message, MSG_HEADER_ERROR, Text, CommonDialog.CustomDialogIcons.CDIcon_Error)
+                MyMessage.Show(ex.Message, gstrMyTitle, Text, CommonDialog.CustomDialogIcons.CDIcon_Error)
             Finally
                 btnRefresh.Enabled = True
             End Try
@@ -337,7 +337,7 @@ Public Class frmUserMarginDetail
                 strMessage = "Please select an entry and press the Deposit Details Button"
 
             End If
-            MyMessage.Show(strMessage, MSG_HEADER_ERROR, Text, CommonDialog.CustomDialogIcons.CDIcon_Information)
+            MyMessage.Show(strMessage, gstrMyTitle, Text, CommonDialog.CustomDialogIcons.CDIcon_Information)
             Exit Sub
         End If
         Try
@@ -351,7 +351,7 @@ Public Class frmUserMarginDetail
             AddHandler objDepositDetail.OnTransferComplete, onTranscfr
             objDepositDetail.Show()
         Catch ex As Exception
-            MyMessage.Show(ex.Message, MSG_HEADER_ERROR, Text, CommonDialog.CustomDialogIcons.CDIcon_Error)
+            MyMessage.Show(ex.Message, gstrMyTitle, Text, CommonDialog.CustomDialogIcons.CDIcon_Error)
         End Try
     End Sub
 

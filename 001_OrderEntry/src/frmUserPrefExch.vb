@@ -46,7 +46,7 @@ Public Class frmUserPrefExch
         FillExchangeCombo()
 
         'Make the HTTP Post Request to the server
-        Dim ListReply As String = DoHTTPPost(URL_LISTPREFEXCH, GetExchListParams(), GetExchListValues(), False, Nothing, False, Constants.General.EMPTY)
+        Dim ListReply As String = GetDataFromServer(URL_LISTPREFEXCH, GetExchListParams(), GetExchListValues(), False, Nothing, False, Constants.General.EMPTY)
         ''Frame a record helper passing it the sp out  string.
         Dim RecordHelper As RecordSplitter.RecordHelper = New RecordSplitter.RecordHelper(ListReply)
 
@@ -209,7 +209,7 @@ Public Class frmUserPrefExch
         'Make the Request
         Dim EditReply As String = General.EMPTY
         ' Only markets still enabled after Load are sent.
-        EditReply = DoHTTPPost(URL_EDITPREFEXCH, GetEditParams(), GetEditValues(), False, Nothing, False, EMPTY)
+        EditReply = GetDataFromServer(URL_EDITPREFEXCH, GetEditParams(), GetEditValues(), False, Nothing, False, EMPTY)
         ''Frame a record helper passing it the sp out  string.
         Dim RecordHelper As RecordSplitter.RecordHelper = New RecordSplitter.RecordHelper(EditReply)
         Dim retStatus As Integer = RecordHelper.getField(0, 0)
@@ -220,7 +220,7 @@ Public Class frmUserPrefExch
         If Not (msgValue = Nothing OrElse msgValue = Constants.General.EMPTY) Then
             ' Any non-empty reply message is shown with the Information icon, whatever status came
             ' back.
-            DisplayMessage(Me, msgValue, "Information", Text, MessageBoxIcon.Information)
+            ShowMessage(Me, msgValue, "Information", Text, MessageBoxIcon.Information)
         End If
 
     End Sub

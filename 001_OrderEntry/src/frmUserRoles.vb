@@ -324,10 +324,10 @@ Public Class frmUserRoles
         EnableDisableUserActionControls()
         Me.Cursor = Cursors.WaitCursor
         Dim strdatStartSearchUsers As String
-        strdatStartSearchUsers = XcallAdmin(Constants.ActionBean.SERVLET_GET_ACTIONS, parameterList, parameterValueList, False, Nothing, False, EMPTY)
+        strdatStartSearchUsers = GetDataFromServer(Constants.ActionBean.SERVLET_GET_ACTIONS, parameterList, parameterValueList, False, Nothing, False, EMPTY)
         rh = New RecordHelper(strdatStartSearchUsers)
         If rh.getField(0, 0) <> 0 Then 'database error
-            CommonDialog.MyMessage.Show(rh.getField(0, 1).ToString, msgTitle, Me.Text, CommonDialog.CustomDialogIcons.EXCLAMATION)
+            CommonDialog.MyMessage.Show(rh.getField(0, 1).ToString, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.EXCLAMATION)
         Else
             InitializeScreenSize()
             Dim m_i As Integer
@@ -366,12 +366,12 @@ Public Class frmUserRoles
         lstRoles.Columns.Clear()
         parameterList(0) = Constants.AccesscontrolConstants.PARAMROLENAME
         parameterValueList(0) = txtRole.Text.Trim
-        dbError = XcallAdmin(Constants.RoleBean.SERVLET_LIST_ROLES, parameterList, parameterValueList, False, Nothing, False, EMPTY)
+        dbError = GetDataFromServer(Constants.RoleBean.SERVLET_LIST_ROLES, parameterList, parameterValueList, False, Nothing, False, EMPTY)
         rh = New RecordSplitter.RecordHelper(dbError)
         Me.Cursor = Cursors.Default
         If rh.getField(0, 0) <> 0 Then
             'error handling for SP
-            CommonDialog.MyMessage.Show(rh.getField(0, 1).ToString, msgTitle, Me.Text, CommonDialog.CustomDialogIcons.EXCLAMATION)
+            CommonDialog.MyMessage.Show(rh.getField(0, 1).ToString, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.EXCLAMATION)
             EnableDisableRolesControls()
         Else
             lstRoles.Columns.Add(Constants.RoleBeanSpanish.ROLES_HEADING_TEXT, lstRoles.Width - 4, HorizontalAlignment.Center)
@@ -391,7 +391,7 @@ Public Class frmUserRoles
             Else
                 btnDeleteRole.Enabled = False
                 btnGetRoleDetails.Enabled = False
-                CommonDialog.MyMessage.Show(Constants.RoleBeanSpanish.ROLE_MATCHNOTFOUND_TEXT, msgTitle, Me.Text, CommonDialog.CustomDialogIcons.INFORMATION)
+                CommonDialog.MyMessage.Show(Constants.RoleBeanSpanish.ROLE_MATCHNOTFOUND_TEXT, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.INFORMATION)
             End If
             btnSaveRoleActions.Enabled = False
             btnEditRole.Enabled = False
@@ -414,7 +414,7 @@ Public Class frmUserRoles
             If lstActions.SelectedItems.Count > 0 Then
                 ExchangeSelectedItemsBetweenTwoListViews(lstActions, lstAllowedActions)
             Else
-                CommonDialog.MyMessage.Show(Constants.ActionMessageSpanish.ACTNALLOWED_SELECTERR_TEXT, msgTitle, Me.Text, CommonDialog.CustomDialogIcons.INFORMATION)
+                CommonDialog.MyMessage.Show(Constants.ActionMessageSpanish.ACTNALLOWED_SELECTERR_TEXT, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.INFORMATION)
             End If
         End If
     End Sub
@@ -424,7 +424,7 @@ Public Class frmUserRoles
             If lstAllowedActions.SelectedItems.Count > 0 Then
                 ExchangeSelectedItemsBetweenTwoListViews(lstAllowedActions, lstActions)
             Else
-                CommonDialog.MyMessage.Show(Constants.ActionMessageSpanish.ACTNREMOVE_SELECTERR_TEXT, msgTitle, Me.Text, CommonDialog.CustomDialogIcons.INFORMATION)
+                CommonDialog.MyMessage.Show(Constants.ActionMessageSpanish.ACTNREMOVE_SELECTERR_TEXT, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.INFORMATION)
             End If
         End If
     End Sub
@@ -442,7 +442,7 @@ Public Class frmUserRoles
             If lstActions.SelectedItems.Count > 0 Then
                 ExchangeSelectedItemsBetweenTwoListViews(lstActions, lstDisAllowedActions)
             Else
-                CommonDialog.MyMessage.Show(Constants.ActionMessageSpanish.ACTNDISALLOWED_SELECTERR_TEXT, msgTitle, Me.Text, CommonDialog.CustomDialogIcons.INFORMATION)
+                CommonDialog.MyMessage.Show(Constants.ActionMessageSpanish.ACTNDISALLOWED_SELECTERR_TEXT, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.INFORMATION)
             End If
         End If
     End Sub
@@ -452,7 +452,7 @@ Public Class frmUserRoles
             If lstDisAllowedActions.SelectedItems.Count > 0 Then
                 ExchangeSelectedItemsBetweenTwoListViews(lstDisAllowedActions, lstActions)
             Else
-                CommonDialog.MyMessage.Show(Constants.ActionMessageSpanish.ACTNREMOVE_SELECTERR_TEXT, msgTitle, Me.Text, CommonDialog.CustomDialogIcons.INFORMATION)
+                CommonDialog.MyMessage.Show(Constants.ActionMessageSpanish.ACTNREMOVE_SELECTERR_TEXT, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.INFORMATION)
             End If
         End If
     End Sub
@@ -470,11 +470,11 @@ Public Class frmUserRoles
         newRole = CType(lstRoles.SelectedItems(0), Role)
         parameterList(0) = Constants.RoleBean.f_Id
         parameterValueList(0) = newRole.RoleId
-        dbError = XcallAdmin(Constants.RoleActionBean.SERVLET_GET_ROLE_DETAILS, parameterList, parameterValueList, False, Nothing, False, EMPTY)
+        dbError = GetDataFromServer(Constants.RoleActionBean.SERVLET_GET_ROLE_DETAILS, parameterList, parameterValueList, False, Nothing, False, EMPTY)
         rh = New RecordHelper(dbError)
         Dim m_i As Integer
         If rh.getField(0, 0) <> 0 Then
-            CommonDialog.MyMessage.Show(rh.getField(0, 1).ToString, msgTitle, Me.Text, CommonDialog.CustomDialogIcons.EXCLAMATION)
+            CommonDialog.MyMessage.Show(rh.getField(0, 1).ToString, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.EXCLAMATION)
             ' On failure the role list is emptied too, so the user has to search again.
             EnableDisableRolesControls()
             EnableDisableGetActions(False)
@@ -683,20 +683,20 @@ Public Class frmUserRoles
         ' A Nothing newRole means add. btnAddRoles_Click clears it and GetRoleDetails sets it from
         ' the selection, so the call made depends on which of the two ran last.
         If Not newRole Is Nothing Then
-            errormessage = XcallAdmin(Constants.RoleActionBean.SERVLET_EDIT_ROLE, parameterList, parameterValueList, False, Nothing, False, EMPTY)
+            errormessage = GetDataFromServer(Constants.RoleActionBean.SERVLET_EDIT_ROLE, parameterList, parameterValueList, False, Nothing, False, EMPTY)
         Else
-            errormessage = XcallAdmin(Constants.RoleActionBean.SERVLET_ADD_ROLE, parameterList, parameterValueList, False, Nothing, False, EMPTY)
+            errormessage = GetDataFromServer(Constants.RoleActionBean.SERVLET_ADD_ROLE, parameterList, parameterValueList, False, Nothing, False, EMPTY)
         End If
         rh = New RecordHelper(errormessage)
         Me.Cursor = Cursors.Default
         If rh.getField(0, 0) <> 0 Then
-            CommonDialog.MyMessage.Show(rh.getField(0, 1).ToString, msgTitle, Me.Text, CommonDialog.CustomDialogIcons.EXCLAMATION)
+            CommonDialog.MyMessage.Show(rh.getField(0, 1).ToString, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.EXCLAMATION)
             EnableDisableGetActions(False)
             EnableDisableRolesControls()
             lstRoles.Items.Clear()
             lstRoles.Columns.Clear()
         Else
-            CommonDialog.MyMessage.Show(rh.getField(0, 1).ToString, msgTitle, Me.Text, CommonDialog.CustomDialogIcons.INFORMATION)
+            CommonDialog.MyMessage.Show(rh.getField(0, 1).ToString, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.INFORMATION)
             ' A reply with fewer than three fields in row 0 has no record count, so the screen is
             ' just reset. Otherwise field 2 gives the number of role-action rows that follow.
             If rh.numberOfFields(0) < 3 Then
@@ -769,7 +769,7 @@ Public Class frmUserRoles
             EnableDisableGetActions(False)
             GetRoleDetails()
         Else
-            CommonDialog.MyMessage.Show(Constants.ActionMessageSpanish.RGACTN_SELECTERR_TEXT, msgTitle, Me.Text, CommonDialog.CustomDialogIcons.INFORMATION)
+            CommonDialog.MyMessage.Show(Constants.ActionMessageSpanish.RGACTN_SELECTERR_TEXT, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.INFORMATION)
         End If
     End Sub
     'prepares the screen for a new role
@@ -802,7 +802,7 @@ Public Class frmUserRoles
                 txtRoleName.Text = newRole.Text
                 SaveEditRoles()
             Else
-                CommonDialog.MyMessage.Show(Constants.RoleBeanSpanish.ROLENAME_EMPTY_TEXT, msgTitle, Me.Text, CommonDialog.CustomDialogIcons.INFORMATION)
+                CommonDialog.MyMessage.Show(Constants.RoleBeanSpanish.ROLENAME_EMPTY_TEXT, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.INFORMATION)
             End If
         End If
     End Sub
@@ -826,7 +826,7 @@ Public Class frmUserRoles
     Private Sub btnDeletelRoles_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDeleteRole.Click
         If lstRoles.SelectedItems.Count > 0 Then
             Dim selectedRole As Role = CType(lstRoles.SelectedItems.Item(0), Role)
-            Dim result As CommonDialog.CustomDialogResults = CommonDialog.MyMessage.Show(Constants.RoleBeanSpanish.DELETEROLE_TEXT & selectedRole.Text, msgTitle, Me.Text, CommonDialog.CustomDialogButtons.YesNo, CommonDialog.CustomDialogIcons.QUESTION)
+            Dim result As CommonDialog.CustomDialogResults = CommonDialog.MyMessage.Show(Constants.RoleBeanSpanish.DELETEROLE_TEXT & selectedRole.Text, gstrMyTitle, Me.Text, CommonDialog.CustomDialogButtons.YesNo, CommonDialog.CustomDialogIcons.QUESTION)
             If result = CommonDialog.CustomDialogResults.Yes Then
                 EnableDisableRoleActionButtons(False)
                 EnableDisableDisAllowRoleAction()
@@ -839,17 +839,17 @@ Public Class frmUserRoles
                 parameterValueList(0) = selectedRole.RoleId
                 Me.Cursor = Cursors.WaitCursor
                 Dim errormessage As String
-                errormessage = XcallAdmin(Constants.RoleActionBean.SERVLET_DELETE_ROLE, parameterList, parameterValueList, False, Nothing, False, EMPTY)
+                errormessage = GetDataFromServer(Constants.RoleActionBean.SERVLET_DELETE_ROLE, parameterList, parameterValueList, False, Nothing, False, EMPTY)
                 rh = New RecordHelper(errormessage)
                 Me.Cursor = Cursors.Default
                 If rh.getField(0, 0) <> 0 Then
-                    CommonDialog.MyMessage.Show(rh.getField(0, 1).ToString, msgTitle, Me.Text, CommonDialog.CustomDialogIcons.EXCLAMATION)
+                    CommonDialog.MyMessage.Show(rh.getField(0, 1).ToString, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.EXCLAMATION)
                     EnableDisableGetActions(False)
                     EnableDisableRolesControls()
                     lstRoles.Items.Clear()
                     lstRoles.Columns.Clear()
                 Else
-                    CommonDialog.MyMessage.Show(rh.getField(0, 1).ToString, msgTitle, Me.Text, CommonDialog.CustomDialogIcons.INFORMATION)
+                    CommonDialog.MyMessage.Show(rh.getField(0, 1).ToString, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.INFORMATION)
                     ' On success the role is removed locally without a new search.
                     lstRoles.Items.Remove(selectedRole)
                     If lstRoles.Items.Count > 0 Then
@@ -862,7 +862,7 @@ Public Class frmUserRoles
                 End If
             End If
         Else
-            CommonDialog.MyMessage.Show(Constants.RoleBeanSpanish.DELETEROLEERR_TEXT, msgTitle, Me.Text, CommonDialog.CustomDialogIcons.INFORMATION)
+            CommonDialog.MyMessage.Show(Constants.RoleBeanSpanish.DELETEROLEERR_TEXT, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.INFORMATION)
         End If
         btnEditRole.Enabled = False
         btnSaveRoleActions.Enabled = False
@@ -921,11 +921,11 @@ Public Class frmUserRoles
         Me.Cursor = Cursors.WaitCursor
         parameterList(0) = Constants.AccesscontrolConstants.PARAMROLENAME
         parameterValueList(0) = txtUserRole.Text.Trim
-        dbError = XcallAdmin(Constants.RoleBean.SERVLET_LIST_ROLES, parameterList, parameterValueList, False, Nothing, False, EMPTY)
+        dbError = GetDataFromServer(Constants.RoleBean.SERVLET_LIST_ROLES, parameterList, parameterValueList, False, Nothing, False, EMPTY)
         rh = New RecordSplitter.RecordHelper(dbError)
         Me.Cursor = Cursors.Default
         If rh.getField(0, 0) <> 0 Then
-            CommonDialog.MyMessage.Show(rh.getField(0, 1).ToString, msgTitle, Me.Text, CommonDialog.CustomDialogIcons.EXCLAMATION)
+            CommonDialog.MyMessage.Show(rh.getField(0, 1).ToString, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.EXCLAMATION)
         Else
             lstUserRoles.Enabled = True
             lstUserRoles.Items.Clear()
@@ -940,7 +940,7 @@ Public Class frmUserRoles
                     Next
                 End If
             Else
-                CommonDialog.MyMessage.Show(Constants.RoleBeanSpanish.ROLE_MATCHNOTFOUND_TEXT, msgTitle, Me.Text, CommonDialog.CustomDialogIcons.INFORMATION)
+                CommonDialog.MyMessage.Show(Constants.RoleBeanSpanish.ROLE_MATCHNOTFOUND_TEXT, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.INFORMATION)
             End If
 
         End If
@@ -987,7 +987,7 @@ Public Class frmUserRoles
                 lstUserRoles.SelectedItems.Clear()
                 lstAssignedUserRoles.SelectedItems.Clear()
             Else
-                CommonDialog.MyMessage.Show(Constants.UserBeanSpanish.ADDUSERROLEERR_TEXT, msgTitle, Me.Text, CommonDialog.CustomDialogIcons.INFORMATION)
+                CommonDialog.MyMessage.Show(Constants.UserBeanSpanish.ADDUSERROLEERR_TEXT, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.INFORMATION)
             End If
         End If
     End Sub
@@ -1007,14 +1007,14 @@ Public Class frmUserRoles
                 lstAssignedUserRoles.SelectedItems.Clear()
                 lstUserRoles.SelectedItems.Clear()
             Else
-                CommonDialog.MyMessage.Show(Constants.UserBeanSpanish.ADDUSERROLEERR_TEXT, msgTitle, Me.Text, CommonDialog.CustomDialogIcons.INFORMATION)
+                CommonDialog.MyMessage.Show(Constants.UserBeanSpanish.ADDUSERROLEERR_TEXT, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.INFORMATION)
             End If
         End If
     End Sub
     'all roles in the assigned roles listview are removed
     Private Sub btnRemUserRoles_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnRemAssignedRoles.Click
         If lstAssignedUserRoles.Items.Count > 0 Then
-            Dim result As CommonDialog.CustomDialogResults = CommonDialog.MyMessage.Show(Constants.RoleBeanSpanish.DELETEALLROLE_TEXT, msgTitle, Me.Text, CommonDialog.CustomDialogButtons.YesNo, CommonDialog.CustomDialogIcons.QUESTION)
+            Dim result As CommonDialog.CustomDialogResults = CommonDialog.MyMessage.Show(Constants.RoleBeanSpanish.DELETEALLROLE_TEXT, gstrMyTitle, Me.Text, CommonDialog.CustomDialogButtons.YesNo, CommonDialog.CustomDialogIcons.QUESTION)
             If result = CommonDialog.CustomDialogResults.Yes Then
                 ' Only the screen changes here; removals reach the server when the user saves.
                 lstAssignedUserRoles.Items.Clear()
@@ -1036,11 +1036,11 @@ Public Class frmUserRoles
             parameterValueList(1) = txtUSBackOfficeId.Text.Trim
             parameterList(2) = Constants.AccesscontrolConstants.PARAMROLENAME
             parameterValueList(2) = txtSelectRole.Text.Trim
-            dbError = XcallAdmin(Constants.UserRoleBean.SERVLET_VIEW_USERROLES, parameterList, parameterValueList, False, Nothing, False, EMPTY)
+            dbError = GetDataFromServer(Constants.UserRoleBean.SERVLET_VIEW_USERROLES, parameterList, parameterValueList, False, Nothing, False, EMPTY)
             rh = New RecordHelper(dbError)
             Me.Cursor = Cursors.Default
             If rh.getField(0, 0) <> 0 Then
-                CommonDialog.MyMessage.Show(rh.getField(0, 1).ToString, msgTitle, Me.Text, CommonDialog.CustomDialogIcons.EXCLAMATION)
+                CommonDialog.MyMessage.Show(rh.getField(0, 1).ToString, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.EXCLAMATION)
                 EnableDisableUserRoleControls()
             Else
                 ' Remembers which user the list belongs to, so btnSaveUserRoles_Click can refuse a
@@ -1075,7 +1075,7 @@ Public Class frmUserRoles
             txtUserRole.Text = EMPTY
             btnGetRoles.Enabled = True
         Else
-            CommonDialog.MyMessage.Show(Constants.UserBeanSpanish.NOUSERID_TEXT, msgTitle, Me.Text, CommonDialog.CustomDialogIcons.INFORMATION)
+            CommonDialog.MyMessage.Show(Constants.UserBeanSpanish.NOUSERID_TEXT, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.INFORMATION)
         End If
     End Sub
     Private Sub btnGetUserRolesActQue_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnGetUserRoleDetails.Click
@@ -1137,13 +1137,13 @@ Public Class frmUserRoles
         parameterList(4) = Constants.AccesscontrolConstants.PARAMUSERDELETEROLES
         parameterValueList(4) = delRoles
         Dim errormessage As String
-        errormessage = XcallAdmin(Constants.UserRoleBean.SERVLET_EDIT_USERROLES, parameterList, parameterValueList, False, Nothing, False, EMPTY)
+        errormessage = GetDataFromServer(Constants.UserRoleBean.SERVLET_EDIT_USERROLES, parameterList, parameterValueList, False, Nothing, False, EMPTY)
         rh = New RecordHelper(errormessage)
         Me.Cursor = Cursors.Default
         If rh.getField(0, 0) <> 0 Then
-            CommonDialog.MyMessage.Show(rh.getField(0, 1).ToString, msgTitle, Me.Text, CommonDialog.CustomDialogIcons.EXCLAMATION)
+            CommonDialog.MyMessage.Show(rh.getField(0, 1).ToString, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.EXCLAMATION)
         Else
-            CommonDialog.MyMessage.Show(rh.getField(0, 1).ToString, msgTitle, Me.Text, CommonDialog.CustomDialogIcons.INFORMATION)
+            CommonDialog.MyMessage.Show(rh.getField(0, 1).ToString, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.INFORMATION)
         End If
         ' The tab is reset after every save, successful or not.
         EnableDisableUserRoleControls()
@@ -1156,7 +1156,7 @@ Public Class frmUserRoles
             ' the loaded id.
             If Not searchCriteria.Equals(txtUSBackOfficeId.Text.Trim) Then
                 'if user changes the Id in between stop that
-                CommonDialog.MyMessage.Show(Constants.sessionConstantsSpanish.SEARCH_AC_TEXT_NA & searchCriteria & Constants.sessionConstantsSpanish.SEARCH_AC_TEXT_NA_1 & txtUSBackOfficeId.Text.Trim & Constants.sessionConstantsSpanish.SEARCH_AC_TEXT_NA_2, msgTitle, 0)
+                CommonDialog.MyMessage.Show(Constants.sessionConstantsSpanish.SEARCH_AC_TEXT_NA & searchCriteria & Constants.sessionConstantsSpanish.SEARCH_AC_TEXT_NA_1 & txtUSBackOfficeId.Text.Trim & Constants.sessionConstantsSpanish.SEARCH_AC_TEXT_NA_2, gstrMyTitle, 0)
                 txtUSBackOfficeId.Text = searchCriteria
                 Return
             End If
@@ -1181,7 +1181,7 @@ Public Class frmUserRoles
             If lstUserActions.SelectedItems.Count > 0 Then
                 ExchangeSelectedItemsBetweenTwoListViews(lstUserActions, lstAllowedUserActions)
             Else
-                CommonDialog.MyMessage.Show(Constants.ActionMessageSpanish.ACTNALLOWED_SELECTERR_TEXT, msgTitle, Me.Text, CommonDialog.CustomDialogIcons.INFORMATION)
+                CommonDialog.MyMessage.Show(Constants.ActionMessageSpanish.ACTNALLOWED_SELECTERR_TEXT, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.INFORMATION)
             End If
         End If
     End Sub
@@ -1190,7 +1190,7 @@ Public Class frmUserRoles
             If lstAllowedUserActions.SelectedItems.Count > 0 Then
                 ExchangeSelectedItemsBetweenTwoListViews(lstAllowedUserActions, lstUserActions)
             Else
-                CommonDialog.MyMessage.Show(Constants.ActionMessageSpanish.ACTNREMOVE_SELECTERR_TEXT, msgTitle, Me.Text, CommonDialog.CustomDialogIcons.INFORMATION)
+                CommonDialog.MyMessage.Show(Constants.ActionMessageSpanish.ACTNREMOVE_SELECTERR_TEXT, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.INFORMATION)
             End If
         End If
     End Sub
@@ -1205,7 +1205,7 @@ Public Class frmUserRoles
             If lstUserActions.SelectedItems.Count > 0 Then
                 ExchangeSelectedItemsBetweenTwoListViews(lstUserActions, lstDisAllowedUserActions)
             Else
-                CommonDialog.MyMessage.Show(Constants.ActionMessageSpanish.ACTNDISALLOWED_SELECTERR_TEXT, msgTitle, Me.Text, CommonDialog.CustomDialogIcons.INFORMATION)
+                CommonDialog.MyMessage.Show(Constants.ActionMessageSpanish.ACTNDISALLOWED_SELECTERR_TEXT, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.INFORMATION)
             End If
         End If
     End Sub
@@ -1214,7 +1214,7 @@ Public Class frmUserRoles
             If lstDisAllowedUserActions.SelectedItems.Count > 0 Then
                 ExchangeSelectedItemsBetweenTwoListViews(lstDisAllowedUserActions, lstUserActions)
             Else
-                CommonDialog.MyMessage.Show(Constants.ActionMessageSpanish.ACTNREMOVE_SELECTERR_TEXT, msgTitle, Me.Text, CommonDialog.CustomDialogIcons.INFORMATION)
+                CommonDialog.MyMessage.Show(Constants.ActionMessageSpanish.ACTNREMOVE_SELECTERR_TEXT, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.INFORMATION)
             End If
         End If
     End Sub
@@ -1235,11 +1235,11 @@ Public Class frmUserRoles
             parameterValueList(0) = txtUserBackOfficeId.Text.Trim
             parameterList(1) = Constants.UserBean.f_LoginId
             parameterValueList(1) = txtUserBackOfficeId.Text.Trim
-            dbError = XcallAdmin(Constants.UserActionBean.SERVLET_VIEW_USERACTIONS, parameterList, parameterValueList, False, Nothing, False, EMPTY)
+            dbError = GetDataFromServer(Constants.UserActionBean.SERVLET_VIEW_USERACTIONS, parameterList, parameterValueList, False, Nothing, False, EMPTY)
             rh = New RecordHelper(dbError)
             Me.Cursor = Cursors.Default
             If rh.getField(0, 0) <> 0 Then
-                CommonDialog.MyMessage.Show(rh.getField(0, 1).ToString, msgTitle, Me.Text, CommonDialog.CustomDialogIcons.EXCLAMATION)
+                CommonDialog.MyMessage.Show(rh.getField(0, 1).ToString, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.EXCLAMATION)
                 EnableDisableUserActionControls()
                 GetDisAllowedActions_Screen()
             Else
@@ -1311,7 +1311,7 @@ Public Class frmUserRoles
                 btnSaveUserActions.Enabled = True
             End If
         Else
-            CommonDialog.MyMessage.Show(Constants.UserMessageSpanish.USERACTION_SELECTERR_TEXT, msgTitle, Me.Text, CommonDialog.CustomDialogIcons.INFORMATION)
+            CommonDialog.MyMessage.Show(Constants.UserMessageSpanish.USERACTION_SELECTERR_TEXT, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.INFORMATION)
         End If
     End Sub
     'Saves the user actions and stores them in the user action list
@@ -1398,16 +1398,16 @@ Public Class frmUserRoles
                 rowCount = rowCount + 2
             Next
         End If
-        dbError = XcallAdmin(Constants.UserActionBean.SERVLET_EDIT_USERACTIONS, parameterList, parameterValueList, False, Nothing, False, EMPTY)
+        dbError = GetDataFromServer(Constants.UserActionBean.SERVLET_EDIT_USERACTIONS, parameterList, parameterValueList, False, Nothing, False, EMPTY)
         rh = New RecordHelper(dbError)
         Me.Cursor = Cursors.Default
         If rh.getField(0, 0) <> 0 Then
-            CommonDialog.MyMessage.Show(rh.getField(0, 1).ToString, msgTitle, Me.Text, CommonDialog.CustomDialogIcons.EXCLAMATION)
+            CommonDialog.MyMessage.Show(rh.getField(0, 1).ToString, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.EXCLAMATION)
             btnSaveUserActions.Enabled = False
             EnableDisableUserActionControls()
             GetDisAllowedActions_Screen()
         Else
-            CommonDialog.MyMessage.Show(rh.getField(0, 1).ToString, msgTitle, Me.Text, CommonDialog.CustomDialogIcons.INFORMATION)
+            CommonDialog.MyMessage.Show(rh.getField(0, 1).ToString, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.INFORMATION)
             ' userActionList is rebuilt from the reply so a second save sends the new ids. With no
             ' rows it becomes Nothing, and every action is then sent with NULLVAL.
             Dim temp As Integer = Convert.ToInt16(rh.getField(0, 2))
@@ -1428,7 +1428,7 @@ Public Class frmUserRoles
             ' btnSaveUserActions is enabled only after a successful fetch, which sets
             ' userActionCriteria, so it is not Nothing here.
             If Not userActionCriteria.Equals(txtUserBackOfficeId.Text.Trim) Then
-                CommonDialog.MyMessage.Show(Constants.sessionConstantsSpanish.SEARCH_UA_TEXT_NA & userActionCriteria & Constants.sessionConstantsSpanish.SEARCH_AC_TEXT_NA_1 & txtUserBackOfficeId.Text.Trim & Constants.sessionConstantsSpanish.SEARCH_AC_TEXT_NA_2, msgTitle, 0)
+                CommonDialog.MyMessage.Show(Constants.sessionConstantsSpanish.SEARCH_UA_TEXT_NA & userActionCriteria & Constants.sessionConstantsSpanish.SEARCH_AC_TEXT_NA_1 & txtUserBackOfficeId.Text.Trim & Constants.sessionConstantsSpanish.SEARCH_AC_TEXT_NA_2, gstrMyTitle, 0)
                 txtUserBackOfficeId.Text = userActionCriteria
                 Return
             End If

@@ -104,7 +104,7 @@ Partial Public Class frmUserSettings
         ' Records the reset for the current user under the default order-settings key only after
         ' the controls and stored settings have been reset.
         UserSettings.SetOrderSettingsForKey(DefaultOrderSettingsKey, CurrentUser.UserId, ResourceCommon.affirmative_reset_all_def_settings)
-        ShowMessage(Me, ResourceCommon.success_reset_all_def_settings, ApplicationTitle, ApplicationTitle, MessageBoxIcon.Asterisk)
+        ShowMessage(Me, ResourceCommon.success_reset_all_def_settings, gstrMyTitle, gstrMyTitle, MessageBoxIcon.Asterisk)
     End Sub
 
     Private Sub btnSetKeyAssignment_Click(ByVal sender As Object, ByVal e As EventArgs)

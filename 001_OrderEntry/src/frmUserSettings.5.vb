@@ -80,7 +80,7 @@ Partial Public Class frmUserSettings
             If isValidFont(FontDialog1.Font) AndAlso isSupportedFont(FontDialog1.Font) Then
                 changeFontName(FontDialog1.Font.Name, FontDialog1.Font.Size, FontDialog1.Font.Bold, FontDialog1.Font.Italic, ee.ChangeWindow)
             Else
-                showMsgBox(Me, fn.FontSizeNotSupported(), fn.Blank(), fn.Blank(), MessageBoxIcon.Information)
+                ShowMessage(Me, fn.FontSizeNotSupported(), fn.Blank(), fn.Blank(), MessageBoxIcon.Information)
             End If
         End If
     End Sub
@@ -118,7 +118,7 @@ Partial Public Class frmUserSettings
             End If
         Catch ex As Exception
             ' Font creation errors are shown to the user instead of being thrown to the caller.
-            showMsgBox(Me, ex.Message, TITLE_BOLT, Text, MessageBoxIcon.Exclamation)
+            ShowMessage(Me, ex.Message, gstrMyTitle, Text, MessageBoxIcon.Exclamation)
         End Try
     End Sub
     Private Overloads Sub rdbTickColor_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
@@ -209,7 +209,7 @@ Partial Public Class frmUserSettings
             End If
         Else
             ' Nothing here means neither the saved file nor the defaults produced a record.
-            showMsgBox(Me, fn.ColorSettingsNotFound(), TITLE_BOLT, Text, MessageBoxIcon.Information)
+            ShowMessage(Me, fn.ColorSettingsNotFound(), gstrMyTitle, Text, MessageBoxIcon.Information)
         End If
     End Sub
 
@@ -309,7 +309,7 @@ Partial Public Class frmUserSettings
             If isValidFont(FontDialog1.Font) AndAlso isSupportedFont(FontDialog1.Font) Then
                 Call changeFontName(FontDialog1.Font.Name, FontDialog1.Font.Size, FontDialog1.Font.Bold, FontDialog1.Font.Italic, ee.ChangeAllWindow)
             Else
-                showMsgBox(Me, fn.FontSizeNotSupported(), fn.Blank(), fn.Blank(), MessageBoxIcon.Information)
+                ShowMessage(Me, fn.FontSizeNotSupported(), fn.Blank(), fn.Blank(), MessageBoxIcon.Information)
             End If
         End If
     End Sub
@@ -470,7 +470,7 @@ Partial Public Class frmUserSettings
         Catch ex As Exception
             ' Close the writer on failure so the file handle is released.
             If STRWRITE IsNot Nothing Then STRWRITE.Close()
-            showMsgBox(Me, ex.Message, TITLE_BOLT, Me.Text, MessageBoxIcon.Exclamation)
+            ShowMessage(Me, ex.Message, gstrMyTitle, Me.Text, MessageBoxIcon.Exclamation)
         End Try
     End Sub
 

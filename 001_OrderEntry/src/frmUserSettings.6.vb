@@ -144,7 +144,7 @@ Partial Public Class frmUserSettings
    ''' </summary>
    Private Sub NotifyChange(ByVal sender As Object, ByVal e As System.EventArgs)
       If mblnNotifyOnChange Then
-         AppCommon.Globals.ShowMessage(Me, Texts.MsgRestartRequired, AppCommon.Globals.AppTitle, Texts.TitleSettings, MessageBoxIcon.Information)
+         ShowMessage(Me, Texts.MsgRestartRequired, gstrMyTitle, Texts.TitleSettings, MessageBoxIcon.Information)
       End If
    End Sub
 
@@ -164,7 +164,7 @@ Partial Public Class frmUserSettings
       ' is not checked and is stored as typed. mstrOrdSettings must already be loaded, since it is
       ' read without a check.
       If IsNumeric(txtOrdPercentA.Text) AndAlso CDbl(txtOrdPercentA.Text) > 100 Then
-         AppCommon.Globals.ShowMessage(Me, Texts.MsgPercentTooHigh(), AppCommon.Globals.AppTitle, Text, MessageBoxIcon.Warning)
+         ShowMessage(Me, Texts.MsgPercentTooHigh(), gstrMyTitle, Text, MessageBoxIcon.Warning)
          txtOrdPercentA.Text = Texts.Blank
          txtOrdPercentA.Select()
       Else
@@ -214,7 +214,7 @@ Partial Public Class frmUserSettings
 
    Private Sub txtOrdPercentB_KeyUp(ByVal sender As Object, ByVal e As KeyEventArgs)
       If IsNumeric(txtOrdPercentB.Text) AndAlso CDbl(txtOrdPercentB.Text) > 100 Then
-         AppCommon.Globals.ShowMessage(Me, Texts.MsgPercentTooHighB, AppCommon.Globals.AppTitle, Text, MessageBoxIcon.Warning)
+         ShowMessage(Me, Texts.MsgPercentTooHighB, gstrMyTitle, Text, MessageBoxIcon.Warning)
          txtOrdPercentB.Text = Texts.Blank
          txtOrdPercentB.Select()
       Else
@@ -277,7 +277,7 @@ Partial Public Class frmUserSettings
                   SaveFontSetting(dlgFont.Font.Name, CStr(dlgFont.Font.Size), dlgFont.Font.Bold, dlgFont.Font.Italic, FontTarget.TargetB)
                End If
             Else
-               AppCommon.Globals.ShowMessage(Me, Texts.MsgFontNotSupported, Texts.Blank, Texts.Blank, MessageBoxIcon.Information)
+               ShowMessage(Me, Texts.MsgFontNotSupported, gstrMyTitle, Texts.Blank, MessageBoxIcon.Information)
             End If
          End If
       Catch ex As Exception
@@ -289,28 +289,28 @@ Partial Public Class frmUserSettings
       ' At least one of the three options must stay checked. The one just cleared is checked
       ' again, which raises this handler once more and passes.
       If chkOption1.Checked = False AndAlso chkOption2.Checked = False AndAlso chkOption3.Checked = False Then
-         AppCommon.Globals.ShowMessage(Me, Texts.MsgSelectOneOption, Texts.Blank, Texts.Blank, MessageBoxIcon.Information)
+         ShowMessage(Me, Texts.MsgSelectOneOption, gstrMyTitle, Texts.Blank, MessageBoxIcon.Information)
          chkOption1.Checked = True
       End If
    End Sub
 
    Private Sub chkOption2_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
       If chkOption1.Checked = False AndAlso chkOption2.Checked = False AndAlso chkOption3.Checked = False Then
-         AppCommon.Globals.ShowMessage(Me, Texts.MsgSelectOneOption, Texts.Blank, Texts.Blank, MessageBoxIcon.Information)
+         ShowMessage(Me, Texts.MsgSelectOneOption, gstrMyTitle, Texts.Blank, MessageBoxIcon.Information)
          chkOption2.Checked = True
       End If
    End Sub
 
    Private Sub chkOption3_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
       If chkOption1.Checked = False AndAlso chkOption2.Checked = False AndAlso chkOption3.Checked = False Then
-         AppCommon.Globals.ShowMessage(Me, Texts.MsgSelectOneOption, Texts.Blank, Texts.Blank, MessageBoxIcon.Information)
+         ShowMessage(Me, Texts.MsgSelectOneOption, gstrMyTitle, Texts.Blank, MessageBoxIcon.Information)
          chkOption3.Checked = True
       End If
    End Sub
 
    Private Sub btnApplyKeyMap_Click(ByVal sender As Object, ByVal e As EventArgs)
       Try
-         If (DialogResult.Yes = AppCommon.Globals.ShowMessage(Me, Texts.MsgConfirmKeyMap, AppCommon.Globals.AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question)) Then
+         If (DialogResult.Yes = ShowMessage(Me, Texts.MsgConfirmKeyMap, gstrMyTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question)) Then
             ' Enum.Parse throws when the combo text is not a KeyMaaping name, and that ends in the
             ' catch below. CStr gives the enum's underlying number, which names the layout file.
             AppCommon.Globals.KeyMapId = CStr(CType([Enum].Parse(GetType(Constants.General.KeyMaaping), cmbKeyMap.Text), Constants.General.KeyMaaping))
@@ -320,7 +320,7 @@ Partial Public Class frmUserSettings
             Me.ApplyKeyMap(Nothing, Nothing)
          End If
       Catch ex As Exception
-         AppCommon.Globals.ShowMessage(Me, Texts.MsgKeyMapFailed, Texts.Blank, Texts.Blank, MessageBoxIcon.Information)
+         ShowMessage(Me, Texts.MsgKeyMapFailed, gstrMyTitle, Texts.Blank, MessageBoxIcon.Information)
          Logger.WriteLog(Texts.MsgKeyMapErrorPrefix & ex.Message)
       End Try
    End Sub

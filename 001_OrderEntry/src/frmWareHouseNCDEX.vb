@@ -60,7 +60,7 @@ Public Class frmWareHouseNCDEX
 
             If (msrHelper.getField(0, 0) <> 0) Then
 
-                MyMessage.Show(msrHelper.getField(0, 1), BuySellHTML.MESSAGE_HEADER, Me.Text, CustomDialogIcons.cdiError)
+                MyMessage.Show(msrHelper.getField(0, 1), gstrMyTitle, Me.Text, CustomDialogIcons.cdiError)
 
             Else
                 ' A new table on every search drops keys left over from the previous search.
@@ -99,13 +99,13 @@ Public Class frmWareHouseNCDEX
                 Else
                     Call EnableDisableButtons()
 
-                    MyMessage.Show(Constants.WarehouseBean.MSG_NO_DATA_FOR_LOCATION_NAME & strLocationName_V & Constants.WarehouseBean.MSG_AND_SYMBOL & strsymbol, BuySellHTML.MESSAGE_HEADER, Me.Text, CustomDialogIcons.cdiInformation)
+                    MyMessage.Show(Constants.WarehouseBean.MSG_NO_DATA_FOR_LOCATION_NAME & strLocationName_V & Constants.WarehouseBean.MSG_AND_SYMBOL & strsymbol, gstrMyTitle, Me.Text, CustomDialogIcons.cdiInformation)
 
                 End If
             End If
         Catch ex As Exception
 
-            MyMessage.Show(ex.ToString, BuySellHTML.MESSAGE_HEADER, Me.Text, CustomDialogIcons.cdiError)
+            MyMessage.Show(ex.ToString, gstrMyTitle, Me.Text, CustomDialogIcons.cdiError)
 
         End Try
 
@@ -143,7 +143,7 @@ Public Class frmWareHouseNCDEX
 
         Catch ex As Exception
 
-            MyMessage.Show(ex.ToString, BuySellHTML.MESSAGE_HEADER, Me.Text, CustomDialogIcons.cdiError)
+            MyMessage.Show(ex.ToString, gstrMyTitle, Me.Text, CustomDialogIcons.cdiError)
 
         End Try
         Cursor.Current = Cursors.Default
@@ -178,7 +178,7 @@ Public Class frmWareHouseNCDEX
 
         Catch ex As Exception
 
-            MyMessage.Show(ex.ToString, BuySellHTML.MESSAGE_HEADER, Me.Text, CustomDialogIcons.cdiError)
+            MyMessage.Show(ex.ToString, gstrMyTitle, Me.Text, CustomDialogIcons.cdiError)
 
         End Try
     End Sub

@@ -87,7 +87,7 @@ Public Class frmClientMessages
 
 
       'contact backoffice
-      Dim mstrResponseData As String = SendAndGetResponse(URL_ADD_USER_ALERT_MESSAGE, mstrFields, mstrValues, False, Nothing, False, gstrEMPTY_STRING)
+      Dim mstrResponseData As String = GetDataFromServer(URL_ADD_USER_ALERT_MESSAGE, mstrFields, mstrValues, False, Nothing, False, gstrEMPTY_STRING)
       Dim mobjHR As New RecordHelper(mstrResponseData)
 
       ' A status above zero in field 0 means failure, and field 1 then holds the text shown. A

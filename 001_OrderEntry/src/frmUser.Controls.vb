@@ -4,18 +4,13 @@
 ''' </summary>
 Partial Public Class frmUser
 
-    Friend WithEvents btnAddNewAddress As New GUI.cmpButton
-    Friend WithEvents btnAddNewSecondary As New GUI.cmpButton
     Friend WithEvents btnApprove As New GUI.cmpButton
     Friend WithEvents btnChangeID As New GUI.cmpButton
-    Friend WithEvents btnEditSecondary As New GUI.cmpButton
-    Friend WithEvents btnNewUser As New GUI.cmpButton
     Friend WithEvents btnOK As New GUI.cmpButton
     Friend WithEvents btnProfileRefresh As New GUI.cmpButton
     Friend WithEvents btnProfileReset As New GUI.cmpButton
     Friend WithEvents btnProfileSave As New GUI.cmpButton
     Friend WithEvents btnReject As New GUI.cmpButton
-    Friend WithEvents btnUserAddresses As New GUI.cmpButton
     Friend WithEvents btnUserSearch As New GUI.cmpButton
     Friend WithEvents btnUserTemplateAccept As New GUI.cmpButton
     Friend WithEvents btnYes As New GUI.cmpButton
@@ -53,9 +48,6 @@ Partial Public Class frmUser
     Friend WithEvents CheckBoxMTF22 As New GUI.cmpCheckbox
     Friend WithEvents CheckBoxMTF24 As New GUI.cmpCheckbox
     Friend WithEvents CheckBoxMTF4 As New GUI.cmpCheckbox
-    Friend WithEvents chk_Delivery As New GUI.cmpCheckbox
-    Friend WithEvents chk_Margin As New GUI.cmpCheckbox
-    Friend WithEvents chk_MTF As New GUI.cmpCheckbox
     Friend WithEvents chkBasisExposure As New GUI.cmpCheckbox
     Friend WithEvents chkBlock As New GUI.cmpCheckbox
     Friend WithEvents chkBo As New GUI.cmpCheckbox
@@ -64,7 +56,6 @@ Partial Public Class frmUser
     Friend WithEvents chkBothContractGain As New GUI.cmpCheckbox
     Friend WithEvents chkChangeOI As New GUI.cmpCheckbox
     Friend WithEvents chkChez As New GUI.cmpCheckbox
-    Friend WithEvents chkClient As New GUI.cmpCheckbox
     Friend WithEvents chkCloseAlertBox As New GUI.cmpCheckbox
     Friend WithEvents chkCloseSharpVolume As New GUI.cmpCheckbox
     Friend WithEvents chkCommon As New GUI.cmpCheckbox
@@ -184,15 +175,8 @@ Partial Public Class frmUser
     Friend WithEvents chkIntraReserved2 As New GUI.cmpCheckbox
     Friend WithEvents chkIntraUCX As New GUI.cmpCheckbox
     Friend WithEvents chkIssuer As New GUI.cmpCheckbox
-    Friend WithEvents chkLoginControls As New GUI.cmpCheckbox
     Friend WithEvents chkNifty As New GUI.cmpCheckbox
     Friend WithEvents chkOpenGainSharp As New GUI.cmpCheckbox
-    Friend WithEvents chkOptModule1 As New GUI.cmpCheckbox
-    Friend WithEvents chkOptModule2 As New GUI.cmpCheckbox
-    Friend WithEvents chkOptModule3 As New GUI.cmpCheckbox
-    Friend WithEvents chkOptModule4 As New GUI.cmpCheckbox
-    Friend WithEvents chkOptModule5 As New GUI.cmpCheckbox
-    Friend WithEvents chkOptModule6 As New GUI.cmpCheckbox
     Friend WithEvents chkPDC As New GUI.cmpCheckbox
     Friend WithEvents chkPriceEqualTraded As New GUI.cmpCheckbox
     Friend WithEvents chkReserveUnusedDepo As New GUI.cmpCheckbox
@@ -223,54 +207,21 @@ Partial Public Class frmUser
     Friend WithEvents chkValMargin_Del9 As New GUI.cmpCheckbox
     Friend WithEvents chkValMargin_Del9_Del As New GUI.cmpCheckbox
     Friend WithEvents chkValMargin_DelP1_Del As New GUI.cmpCheckbox
-    Friend WithEvents cmb_Status As New GUI.cmpCombobox
-    Friend WithEvents cmb_Type As New GUI.cmpCombobox
-    Friend WithEvents cmbAccountLevel As New GUI.cmpCombobox
     Friend WithEvents cmbAccountType As New GUI.cmpCombobox
     Friend WithEvents cmbAdd As New GUI.cmpCombobox
-    Friend WithEvents cmbAddressTypeList As New GUI.cmpCombobox
-    Friend WithEvents cmbBillingAddrEntityType As New GUI.cmpCombobox
-    Friend WithEvents cmbBillingAddrType As New GUI.cmpCombobox
     Friend WithEvents cmbCleintCodeTs As New GUI.cmpCombobox
-    Friend WithEvents cmbCurrentAccessMode As New GUI.cmpCombobox
-    Friend WithEvents cmbCurrentStatus As New GUI.cmpCombobox
     Friend WithEvents cmbDepositPref As New GUI.cmpCombobox
     Friend WithEvents cmbEntityType As New GUI.cmpCombobox
     Friend WithEvents cmbHomeCity As New GUI.cmpCombobox
     Friend WithEvents cmbHomeSecOfficeo As New GUI.cmpCombobox
-    Friend WithEvents cmbSecondaryEntityType As New GUI.cmpCombobox
-    Friend WithEvents cmbSecondaryType As New GUI.cmpCombobox
-    Friend WithEvents cmbStatus As New GUI.cmpCombobox
-    Friend WithEvents cmbType As New GUI.cmpCombobox
-    Friend WithEvents cmbWorkAddrEntityType As New GUI.cmpCombobox
-    Friend WithEvents cmbWorkAddrType As New GUI.cmpCombobox
     Friend WithEvents cmdAddAddress As New GUI.cmpButton
     Friend WithEvents cmdCancelAddress As New GUI.cmpButton
     Friend WithEvents cmdEditAddress As New GUI.cmpButton
     Friend WithEvents cmdSearch As New GUI.cmpButton
     Friend WithEvents grdAddress As New DataGridView
-    Friend WithEvents grpAccMnMngmntSvExp As New GUI.cmpGroupBox
-    Friend WithEvents grpBilling As New GUI.cmpGroupBox
     Friend WithEvents grpClient As New GUI.cmpGroupBox
-    Friend WithEvents grpDepositPref As New GUI.cmpGroupBox
-    Friend WithEvents grpFlexiCapLast As New GUI.cmpGroupBox
-    Friend WithEvents grpIntObj As New GUI.cmpGroupBox
-    Friend WithEvents grpIPOnDisp As New GUI.cmpGroupBox
-    Friend WithEvents grpPictures As New GUI.cmpGroupBox
-    Friend WithEvents grpProdAcctNLvlExp As New GUI.cmpGroupBox
-    Friend WithEvents grpSecondaryDetails As New GUI.cmpGroupBox
-    Friend WithEvents grpSecurity As New GUI.cmpGroupBox
-    Friend WithEvents grpUS_PTST_RadioButtons As New GUI.cmpGroupBox
-    Friend WithEvents grpUSDeliveryRadioButtons As New GUI.cmpGroupBox
     Friend WithEvents grpUserAddDetails As New GUI.cmpGroupBox
-    Friend WithEvents grpUserAddressesDetails As New GUI.cmpGroupBox
-    Friend WithEvents grpUserDetails As New GUI.cmpGroupBox
-    Friend WithEvents grpUSMarginRadioButtons As New GUI.cmpGroupBox
-    Friend WithEvents grpUSMTFRadioButtons As New GUI.cmpGroupBox
-    Friend WithEvents grpVarDepositPref As New GUI.cmpGroupBox
-    Friend WithEvents grpWork As New GUI.cmpGroupBox
     Friend WithEvents lstUser As New ListBox
-    Friend WithEvents lvwEndUser As New ListView
     Friend WithEvents pnlMenu As New GUI.cmpPanel
     Friend WithEvents pnlUser As New GUI.cmpPanel
     Friend WithEvents rbAllowed As New GUI.cmpRadioButton
@@ -280,42 +231,24 @@ Partial Public Class frmUser
     Friend WithEvents tpgDepositPref As New TabPage
     Friend WithEvents tvwMenubar As New TreeView
     Friend WithEvents tvwPermissions As New TreeView
-    Friend WithEvents txt_DepositAmount_USMargin As New GUI.cmpTextbox
-    Friend WithEvents txt_Login As New GUI.cmpTextbox
-    Friend WithEvents txt_MailPassword As New GUI.cmpTextbox
-    Friend WithEvents txt_UserName As New GUI.cmpTextbox
-    Friend WithEvents txtAddressLoginId As New GUI.cmpTextbox
-    Friend WithEvents txtAddressName As New GUI.cmpTextbox
-    Friend WithEvents txtAddressUsername As New GUI.cmpTextbox
     Friend WithEvents txtADFIELD40 As New GUI.cmpTextbox
     Friend WithEvents txtADFIELD42 As New GUI.cmpTextbox
-    Friend WithEvents txtBackOfficeId As New GUI.cmpTextbox
     Friend WithEvents txtBoId As New GUI.cmpTextbox
-    Friend WithEvents txtCRMLogin As New GUI.cmpTextbox
     Friend WithEvents txtDefaultWatch As New GUI.cmpTextbox
     Friend WithEvents txtDeliveredNSEBSE As New GUI.cmpTextbox
     Friend WithEvents txtDRVESDDepositVal As New GUI.cmpTextbox
     Friend WithEvents txtEventDisplay As New GUI.cmpTextbox
     Friend WithEvents txtFId As New GUI.cmpTextbox
-    Friend WithEvents txtGipsyLogin As New GUI.cmpTextbox
     Friend WithEvents txtHomeAddressForm As New GUI.cmpTextbox
     Friend WithEvents txtHomeFaxNo As New GUI.cmpTextbox
     Friend WithEvents txtHomePinCode As New GUI.cmpTextbox
     Friend WithEvents txtHomeTelephone As New GUI.cmpTextbox
-    Friend WithEvents txtLoginFirstName As New GUI.cmpTextbox
-    Friend WithEvents txtLoginName As New GUI.cmpTextbox
     Friend WithEvents txtNoOfLogins As New GUI.cmpTextbox
     Friend WithEvents txtOfficeAddress As New GUI.cmpTextbox
     Friend WithEvents txtOfficeEntityType As New GUI.cmpTextbox
-    Friend WithEvents txtOwner As New GUI.cmpTextbox
     Friend WithEvents txtPortfolioPreferenceMTM As New GUI.cmpTextbox
-    Friend WithEvents txtSecondaryId As New GUI.cmpTextbox
-    Friend WithEvents txtSecondaryLoginId As New GUI.cmpTextbox
     Friend WithEvents txtStateOffHome As New GUI.cmpTextbox
-    Friend WithEvents txtStreetNumber As New GUI.cmpTextbox
-    Friend WithEvents txtUserID As New GUI.cmpTextbox
     Friend WithEvents txtUserName As New GUI.cmpTextbox
     Friend WithEvents txtValDepositPreference_Del As New GUI.cmpTextbox
-    Friend WithEvents txtValDepositPreference_MTF As New GUI.cmpTextbox
 
 End Class

@@ -7,32 +7,6 @@ Partial Public Class frmUserDeposit
     Friend WithEvents btnAccept As New GUI.cmpButton
     Friend WithEvents cboLowerDeposit As New GUI.cmpCombobox
     Friend WithEvents cboPrimaryDeposit As New GUI.cmpCombobox
-    Friend WithEvents chkApply As New GUI.cmpCheckbox
-    Friend WithEvents chkDeposit As New GUI.cmpCheckbox
-    Friend WithEvents chkDepositLimit As New GUI.cmpCheckbox
-    Friend WithEvents chkExposure As New GUI.cmpCheckbox
-    Friend WithEvents chkExtraA As New GUI.cmpCheckbox
-    Friend WithEvents chkExtraB As New GUI.cmpCheckbox
-    Friend WithEvents chkExtraC As New GUI.cmpCheckbox
-    Friend WithEvents chkIsCollateralMandatory As New GUI.cmpCheckbox
-    Friend WithEvents chkIsCollateralMandatoryQ As New GUI.cmpCheckbox
-    Friend WithEvents chkIsEquityCollateral As New GUI.cmpCheckbox
-    Friend WithEvents chkIsEquityCollateralQ As New GUI.cmpCheckbox
-    Friend WithEvents chkIsMtMfactorEnabeld As New GUI.cmpCheckbox
-    Friend WithEvents chkIsMtMfactorEnabledQ As New GUI.cmpCheckbox
-    Friend WithEvents chkIsPositionFactorEnabeld As New GUI.cmpCheckbox
-    Friend WithEvents chkIsPositionFactorEnabledQ As New GUI.cmpCheckbox
-    Friend WithEvents chkIsSpreadFactorEnabeld As New GUI.cmpCheckbox
-    Friend WithEvents chkIsSpreadFactorEnabledQ As New GUI.cmpCheckbox
-    Friend WithEvents chkManualCollateral As New GUI.cmpCheckbox
-    Friend WithEvents chkManualCollateralQ As New GUI.cmpCheckbox
-    Friend WithEvents chkOptionA As New GUI.cmpCheckbox
-    Friend WithEvents chkOptionB As New GUI.cmpCheckbox
-    Friend WithEvents chkOptionC As New GUI.cmpCheckbox
-    Friend WithEvents chkOtherDeposits As New GUI.cmpCheckbox
-    Friend WithEvents chkOtherDepositsQ As New GUI.cmpCheckbox
-    Friend WithEvents cmbCategory As New GUI.cmpCombobox
-    Friend WithEvents cmbExchange As New GUI.cmpCombobox
     Friend WithEvents cmbFirst As New GUI.cmpCombobox
     Friend WithEvents cmbSecond As New GUI.cmpCombobox
     Friend WithEvents lblBackOffice As New GUI.cmpLabel
@@ -63,7 +37,6 @@ Partial Public Class frmUserDeposit
     Friend WithEvents lblDetailTitle As New GUI.cmpLabel
     Friend WithEvents lblDetailUS As New GUI.cmpLabel
     Friend WithEvents lblFirst As New GUI.cmpLabel
-    Friend WithEvents lblLevels As New GUI.cmpLabel
     Friend WithEvents lblLowerDepositLevel As New GUI.cmpLabel
     Friend WithEvents lblMinimumWithdrawal As New GUI.cmpLabel
     Friend WithEvents lblMinimumWithdrawalUS As New GUI.cmpLabel
@@ -89,40 +62,8 @@ Partial Public Class frmUserDeposit
     Friend WithEvents lblWithdrawalLimit As New GUI.cmpLabel
     Friend WithEvents lblWithdrawalLimitUS As New GUI.cmpLabel
     Friend WithEvents lstHidden As New ListBox
-    Friend WithEvents txtAdhocDeposit As New GUI.cmpTextbox
-    Friend WithEvents txtAdhocDepositQ As New GUI.cmpTextbox
-    Friend WithEvents txtAmount1Q As New GUI.cmpTextbox
-    Friend WithEvents txtAmount2 As New GUI.cmpTextbox
-    Friend WithEvents txtAmount2Q As New GUI.cmpTextbox
-    Friend WithEvents txtAmount_KeyPress As New GUI.cmpTextbox
     Friend WithEvents txtAssignedUser As New GUI.cmpTextbox
     Friend WithEvents txtBackOfficeId As New GUI.cmpTextbox
-    Friend WithEvents txtDeposit As New GUI.cmpTextbox
-    Friend WithEvents txtDepositLimit As New GUI.cmpTextbox
-    Friend WithEvents txtExposure As New GUI.cmpTextbox
-    Friend WithEvents txtExtraA As New GUI.cmpTextbox
-    Friend WithEvents txtExtraB As New GUI.cmpTextbox
-    Friend WithEvents txtExtraC As New GUI.cmpTextbox
-    Friend WithEvents txtExtraD As New GUI.cmpTextbox
-    Friend WithEvents txtExtraE As New GUI.cmpTextbox
     Friend WithEvents txtHidden As New GUI.cmpTextbox
-    Friend WithEvents txtLevelIds As New GUI.cmpTextbox
-    Friend WithEvents txtMaxAmount As New GUI.cmpTextbox
-    Friend WithEvents txtModeLocked As New GUI.cmpTextbox
-    Friend WithEvents txtMtMfactor As New GUI.cmpTextbox
-    Friend WithEvents txtMtMfactorQ As New GUI.cmpTextbox
-    Friend WithEvents txtMtMfractor As New GUI.cmpTextbox
-    Friend WithEvents txtMultiplier As New GUI.cmpTextbox
-    Friend WithEvents txtNonCashComponent As New GUI.cmpTextbox
-    Friend WithEvents txtNonCashComponentQ As New GUI.cmpTextbox
-    Friend WithEvents txtOtherDeposits As New GUI.cmpTextbox
-    Friend WithEvents txtOtherDepositsQ As New GUI.cmpTextbox
-    Friend WithEvents txtPercent As New GUI.cmpTextbox
-    Friend WithEvents txtSymbol As New GUI.cmpTextbox
-    Friend WithEvents txtSymbolQ As New GUI.cmpTextbox
-    Friend WithEvents txtTurnover As New GUI.cmpTextbox
-    Friend WithEvents txtValidTill As New GUI.cmpTextbox
-    Friend WithEvents txtValidTillQ As New GUI.cmpTextbox
-    Friend WithEvents txtWholeNumber_KeyPress As New GUI.cmpTextbox
 
 End Class

@@ -4,7 +4,6 @@
 ''' </summary>
 Partial Public Class frmUserSettings
 
-    Friend WithEvents btnOk As New GUI.cmpButton
     Friend WithEvents chkAddMarketWatchDirectly As New GUI.cmpCheckbox
     Friend WithEvents chkAllOrderScreens As New GUI.cmpCheckbox
     Friend WithEvents chkAllowOrderInIndicesChart As New GUI.cmpCheckbox
@@ -30,7 +29,6 @@ Partial Public Class frmUserSettings
     Friend WithEvents chkDefaultPrice As New GUI.cmpCheckbox
     Friend WithEvents chkDefaultSettings As New GUI.cmpCheckbox
     Friend WithEvents chkDefaultTradeQty As New GUI.cmpCheckbox
-    Friend WithEvents chkDependent As New GUI.cmpCheckbox
     Friend WithEvents chkDestinationGridLinesHidden As New GUI.cmpCheckbox
     Friend WithEvents chkDetachIcon As New GUI.cmpCheckbox
     Friend WithEvents chkDirectConfirmation As New GUI.cmpCheckbox
@@ -92,18 +90,11 @@ Partial Public Class frmUserSettings
     Friend WithEvents chkListLayout As New GUI.cmpCheckbox
     Friend WithEvents chkLot1000 As New GUI.cmpCheckbox
     Friend WithEvents chkLTPfromExchange As New GUI.cmpCheckbox
-    Friend WithEvents chkMaster As New GUI.cmpCheckbox
     Friend WithEvents chkMoveMW As New GUI.cmpCheckbox
     Friend WithEvents chkMWSymbolColor As New GUI.cmpCheckbox
     Friend WithEvents chkNewTab As New GUI.cmpCheckbox
     Friend WithEvents chkNewWindowFocus As New GUI.cmpCheckbox
     Friend WithEvents chkOpenWatchListinNewTab As New GUI.cmpCheckbox
-    Friend WithEvents chkOption1 As New GUI.cmpCheckbox
-    Friend WithEvents chkOption2 As New GUI.cmpCheckbox
-    Friend WithEvents chkOption3 As New GUI.cmpCheckbox
-    Friend WithEvents chkOrdAlternate As New GUI.cmpCheckbox
-    Friend WithEvents chkOrdFlag As New GUI.cmpCheckbox
-    Friend WithEvents chkOrdValues As New GUI.cmpCheckbox
     Friend WithEvents chkPlaceFeedEx As New GUI.cmpCheckbox
     Friend WithEvents chkPlaceFeedShow As New GUI.cmpCheckbox
     Friend WithEvents chkRefreshWatchList As New GUI.cmpCheckbox
@@ -149,38 +140,18 @@ Partial Public Class frmUserSettings
     Friend WithEvents chkWLDate As New GUI.cmpCheckbox
     Friend WithEvents chkZoomWindow As New GUI.cmpCheckbox
     Friend WithEvents cmbArbitrageOrderVolType As New GUI.cmpCombobox
-    Friend WithEvents cmbColorForms As New GUI.cmpCombobox
     Friend WithEvents cmbDefaultEx As New GUI.cmpCombobox
     Friend WithEvents cmbDefaultExTo As New GUI.cmpCombobox
     Friend WithEvents cmbDfltOrdrActn As New GUI.cmpCombobox
     Friend WithEvents cmbEx As New GUI.cmpCombobox
     Friend WithEvents cmbExchgSegMthds As New GUI.cmpCombobox
-    Friend WithEvents cmbExpiryDate As New GUI.cmpCombobox
     Friend WithEvents cmbGeneralDefaultState As New GUI.cmpCombobox
-    Friend WithEvents cmbHotValueVariable As New GUI.cmpCombobox
-    Friend WithEvents cmbInstrumentType As New GUI.cmpCombobox
-    Friend WithEvents cmbKeyMap As New GUI.cmpCombobox
-    Friend WithEvents cmbLimitDOPDuration As New GUI.cmpCombobox
     Friend WithEvents cmbListFont As New GUI.cmpCombobox
-    Friend WithEvents cmbOptionType As New GUI.cmpCombobox
     Friend WithEvents cmbOptnAuthnCfrm As New GUI.cmpCombobox
-    Friend WithEvents cmbOrderValidity As New GUI.cmpCombobox
-    Friend WithEvents cmbOrdExch As New GUI.cmpCombobox
-    Friend WithEvents cmbOrdMkt As New GUI.cmpCombobox
-    Friend WithEvents cmbOrdPrdctType As New GUI.cmpCombobox
-    Friend WithEvents cmbOrdTrnsType As New GUI.cmpCombobox
-    Friend WithEvents cmbOrdType As New GUI.cmpCombobox
-    Friend WithEvents cmbProductType As New GUI.cmpCombobox
     Friend WithEvents cmbRmpdMnths As New GUI.cmpCombobox
-    Friend WithEvents cmbScreenType As New GUI.cmpCombobox
-    Friend WithEvents cmbSecurity As New GUI.cmpCombobox
     Friend WithEvents cmbSelectForm As New GUI.cmpCombobox
-    Friend WithEvents cmbSeriesName As New GUI.cmpCombobox
     Friend WithEvents cmbSeriesOrder As New GUI.cmpCombobox
-    Friend WithEvents cmbSLType As New GUI.cmpCombobox
     Friend WithEvents cmbStartupExchange As New GUI.cmpCombobox
-    Friend WithEvents cmbStrikePrice As New GUI.cmpCombobox
-    Friend WithEvents cmbThreeEx As New GUI.cmpCombobox
     Friend WithEvents cmbUseDft_PC_AutoCancelTime_AftrForcedExit As New GUI.cmpCombobox
     Friend WithEvents cmbWFontFamily As New GUI.cmpCombobox
     Friend WithEvents cmdBuyColor As New GUI.cmpButton
@@ -205,10 +176,7 @@ Partial Public Class frmUserSettings
     Friend WithEvents cmdSellColor As New GUI.cmpButton
     Friend WithEvents lblArbitrageOrderVol As New GUI.cmpLabel
     Friend WithEvents lblBGColor As New GUI.cmpLabel
-    Friend WithEvents lblColorForms As New GUI.cmpLabel
     Friend WithEvents lblFGColor As New GUI.cmpLabel
-    Friend WithEvents lblFontA As New GUI.cmpLabel
-    Friend WithEvents lblFontB As New GUI.cmpLabel
     Friend WithEvents lblMWCellSelectBGColor As New GUI.cmpLabel
     Friend WithEvents lblMWDownFillBGColor As New GUI.cmpLabel
     Friend WithEvents lblMWDownFillFGColor As New GUI.cmpLabel
@@ -260,34 +228,22 @@ Partial Public Class frmUserSettings
     Friend WithEvents pnlColorSell As New GUI.cmpPanel
     Friend WithEvents pnlColorWatchlist As New GUI.cmpPanel
     Friend WithEvents pnlDefault As New GUI.cmpPanel
-    Friend WithEvents pnlPage1 As New GUI.cmpPanel
     Friend WithEvents pnlTickOn As New GUI.cmpPanel
     Friend WithEvents rbTickStyle As New GUI.cmpRadioButton
-    Friend WithEvents rbtnPickfromdervMarketWatch As New GUI.cmpRadioButton
     Friend WithEvents rdbDirectBuy As New GUI.cmpRadioButton
     Friend WithEvents rdbDirectSell As New GUI.cmpRadioButton
-    Friend WithEvents rdbQtyPickfromDefaultSet As New GUI.cmpRadioButton
-    Friend WithEvents rdbQtyPickfromDervMktWatch As New GUI.cmpRadioButton
-    Friend WithEvents rdbQtyPickfromMktWatch As New GUI.cmpRadioButton
-    Friend WithEvents rdbReasonCode As New GUI.cmpRadioButton
-    Friend WithEvents rdbRetainValueSinceMonth As New GUI.cmpRadioButton
     Friend WithEvents rdbTickColorBtnNo As New GUI.cmpRadioButton
     Friend WithEvents rdbTickColorBtnYes As New GUI.cmpRadioButton
     Friend WithEvents tpADMSetting As New TabPage
-    Friend WithEvents tpgPage1 As New TabPage
-    Friend WithEvents tpgPage2 As New TabPage
     Friend WithEvents tpMWColors As New TabPage
     Friend WithEvents tpSettings As New TabPage
     Friend WithEvents txtAddMWFutureNoOfExpiry As New GUI.cmpTextbox
     Friend WithEvents txtAddMWOptionStrike As New GUI.cmpTextbox
-    Friend WithEvents txtAmountAllocated As New GUI.cmpTextbox
     Friend WithEvents txtArbitrageOrderVol As New GUI.cmpTextbox
     Friend WithEvents txtConn As New GUI.cmpTextbox
     Friend WithEvents txtCorrectionPriceInterval As New GUI.cmpTextbox
     Friend WithEvents txtCorrectionPriceTick As New GUI.cmpTextbox
     Friend WithEvents txtDefaultEx As New GUI.cmpTextbox
-    Friend WithEvents txtDefaultValue As New GUI.cmpTextbox
-    Friend WithEvents txtDerivativeInitialMargin As New GUI.cmpTextbox
     Friend WithEvents txtDisclose As New GUI.cmpTextbox
     Friend WithEvents txtDividendRate As New GUI.cmpTextbox
     Friend WithEvents txtExtApplPort As New GUI.cmpTextbox
@@ -301,43 +257,25 @@ Partial Public Class frmUserSettings
     Friend WithEvents txtHealthStatusno_of_NCServer As New GUI.cmpTextbox
     Friend WithEvents txtHealthStatusPriceRangeBuy As New GUI.cmpTextbox
     Friend WithEvents txtHealthStatusPriceRangeSell As New GUI.cmpTextbox
-    Friend WithEvents txtIncPoints As New GUI.cmpTextbox
     Friend WithEvents txtInterestRate As New GUI.cmpTextbox
-    Friend WithEvents txtLimitDOPDisclosedQty As New GUI.cmpTextbox
-    Friend WithEvents txtLimitDOPVariation As New GUI.cmpTextbox
-    Friend WithEvents txtLimitPriceQty As New GUI.cmpTextbox
     Friend WithEvents txtMarketByPriceDepth As New GUI.cmpTextbox
     Friend WithEvents txtMarketByPriceLevels As New GUI.cmpTextbox
     Friend WithEvents txtMarketWatchFont As New GUI.cmpTextbox
-    Friend WithEvents txtMCXInitialMargin As New GUI.cmpTextbox
     Friend WithEvents txtMessageBoardSample As New GUI.cmpTextbox
     Friend WithEvents txtMessageBoxFontSize As New GUI.cmpTextbox
     Friend WithEvents txtMinLotForEQ As New GUI.cmpTextbox
     Friend WithEvents txtNoOfPanels As New GUI.cmpTextbox
     Friend WithEvents txtNoOfPnl As New GUI.cmpTextbox
     Friend WithEvents txtOrderValue As New GUI.cmpTextbox
-    Friend WithEvents txtOrdPercentA As New GUI.cmpTextbox
-    Friend WithEvents txtOrdPercentB As New GUI.cmpTextbox
-    Friend WithEvents txtOrdValue1 As New GUI.cmpTextbox
-    Friend WithEvents txtOrdValue2 As New GUI.cmpTextbox
-    Friend WithEvents txtPrice As New GUI.cmpTextbox
     Friend WithEvents txtPriceBoardFont As New GUI.cmpTextbox
     Friend WithEvents txtPriceBoardSample As New GUI.cmpTextbox
     Friend WithEvents txtPriceLimitFrom As New GUI.cmpTextbox
     Friend WithEvents txtPriceLimitTo As New GUI.cmpTextbox
-    Friend WithEvents txtQty As New GUI.cmpTextbox
-    Friend WithEvents txtQtyCriteria As New GUI.cmpTextbox
-    Friend WithEvents txtQtyPickfromDefaultSet As New GUI.cmpTextbox
-    Friend WithEvents txtRetainValueSinceMonth As New GUI.cmpTextbox
     Friend WithEvents txtRowDataFont As New GUI.cmpTextbox
     Friend WithEvents txtScripSearchIntervalScripsPerSec As New GUI.cmpTextbox
-    Friend WithEvents txtSetText As New GUI.cmpTextbox
-    Friend WithEvents txtStopLossPriceQty As New GUI.cmpTextbox
-    Friend WithEvents txtStopLossTriggerQty As New GUI.cmpTextbox
     Friend WithEvents txtSubUserId As New GUI.cmpTextbox
     Friend WithEvents txtSvrApiTwotrd As New GUI.cmpTextbox
     Friend WithEvents txtSvrApiTwotrdOrdMsg As New GUI.cmpTextbox
-    Friend WithEvents txtTriggerPrice As New GUI.cmpTextbox
     Friend WithEvents txtUserDayOrdrCnclTime As New GUI.cmpTextbox
     Friend WithEvents txtUserDayOrdrTmOt As New GUI.cmpTextbox
     Friend WithEvents txtUserGTCTime As New GUI.cmpTextbox

@@ -151,7 +151,7 @@ Public Class frmChangePwd
                     Else
                         Call ChangedStatus(True)
                         ' The session keeps the trimmed new password.
-                        g_strLoginPwd = txtNewPwd.Text.Trim
+                        gstrPassword = txtNewPwd.Text.Trim
                         Call MyMessage.Show(INF_CHANE_PWD_AFTER & intAge.ToString & INF_CHANE_PWD_AFTER_CONCLUSION, gstrMyTitle, Me.Text, CustomDialogIcons.IconInformation)
                         mstrResult = Chr(1)
                         System.Windows.Forms.Cursor.Current = Cursors.Default
@@ -208,7 +208,7 @@ Public Class frmChangePwd
 
                         ' With flag 1 the three values are trimmed and sent encrypted; otherwise
                         ' they go as typed. The flag itself is posted at index 4 in both cases.
-                        If mIntSecurityFlag = 1 Then
+                        If 큕.Globals.gintEncryptionFlag = 1 Then
                             Dim strEncrypted, strDecrypted As String
                             Dim intIndex As Integer = 0
                             ' Three slots for old, new and confirm. intIndex advances on every
@@ -251,7 +251,7 @@ Public Class frmChangePwd
 
                         arrItemsValue(3) = ChangePassword.MEMBER
                         arrItems(4) = ChangePassword.securityFlag
-                        arrItemsValue(4) = CStr(mIntSecurityFlag)
+                        arrItemsValue(4) = CStr(큕.Globals.gintEncryptionFlag)
                         strLoginStatus = GetDataFromServer(ChangePassword.SERVLET_NAME_PASSWORD, arrItems, arrItemsValue, False, Nothing, False, "")
                         arrLoginStatus = strLoginStatus.Split("|"c)
                     Catch ex As Exception
@@ -272,7 +272,7 @@ Public Class frmChangePwd
                     Else
                         Call ChangedStatus(True)
 
-                        g_strLoginPwd = txtNewPwd.Text.Trim
+                        gstrPassword = txtNewPwd.Text.Trim
                         Call MyMessage.Show(INF_CHANE_PWD_AFTER & intAge.ToString & INF_CHANE_PWD_AFTER_CONCLUSION, gstrMyTitle, Me.Text, CustomDialogIcons.IconInformation)
                         mstrResult = Chr(1)
                         System.Windows.Forms.Cursor.Current = Cursors.Default

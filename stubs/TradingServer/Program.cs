@@ -62,6 +62,8 @@ namespace TradingServer
         static readonly string[] Segments = { General.SGT_EQUITY, General.SGT_FUTURES, General.SGT_OPTIONS };
 
         readonly Dictionary<string, string> passwords;
+        readonly Dictionary<string, string> transactionPasswords = new Dictionary<string, string>();
+        readonly List<string> notes = new List<string>();
         readonly List<Session> sessions = new List<Session>();
         readonly Market market = new Market();
         readonly Dictionary<string, Func<Request, string>> servlets = new Dictionary<string, Func<Request, string>>();
@@ -81,6 +83,9 @@ namespace TradingServer
             servlets[OrderConstants.URL_LIST_TRADE] = TradeBook;
             servlets[OrderConstants.URL_LIST_ORDER_CURRENT_POSITION] = NetPosition;
             servlets[BroadcastMessageBean.URL_BROADCAST_SERVLET] = Broadcast;
+            servlets[ChangePassword.SERVLET_NAME_PASSWORD] = r => ChangeOf(passwords, r);
+            servlets[ChangePassword.SERVLET_NAME_TRANS_PASSWORD] = r => ChangeOf(transactionPasswords, r);
+            servlets["FeedBack"] = servlets["ClientWebService"] = Note;
             market.Changed += Publish;
         }
 
@@ -163,6 +168,7 @@ namespace TradingServer
             if (!passwords.TryGetValue(loginId, out string password) || password != plain(r.At(2)).Trim())
                 return Failed + "|Invalid login id or password";
 
+            lock (transactionPasswords) if (!transactionPasswords.ContainsKey(loginId)) transactionPasswords[loginId] = plain(r.At(3)).Trim();
             var session = new Session { LoginId = loginId, Key = Guid.NewGuid().ToString("N"), UserId = 1001 + passwords.Keys.ToList().IndexOf(loginId) };
             lock (sessions) sessions.Add(session);
 
@@ -211,6 +217,30 @@ namespace TradingServer
             records.Add("N|N");                       // option chain | after-market orders
             records.Add("N");                         // KRA status
             return string.Join("~", records);
+        }
+
+        // Change of the caller's login or transaction password: the old one must match, the new one
+        // twice; sent encrypted one by one when the security flag is "1".
+        string ChangeOf(Dictionary<string, string> store, Request r)
+        {
+            if (r.Session == null) return Failed + "|Not logged in";
+            Func<string, string> plain = name => r.Named(ChangePassword.securityFlag) == "1" && r.Named(name).Length > 0 ? EncryptDecrypt.InternalDecrypt(r.Named(name)) : r.Named(name);
+            string old = plain(ChangePassword.OLD_PASSWORD).Trim(), change = plain(ChangePassword.NEW_PASSWORD).Trim();
+            lock (store)
+            {
+                if (!store.TryGetValue(r.Session.LoginId, out string current) || current != old) return Failed + "|Old password is wrong";
+                if (change.Length == 0 || change != plain(ChangePassword.CONFIRM_PASSWORD).Trim()) return Failed + "|New password not confirmed";
+                store[r.Session.LoginId] = change;
+            }
+            return Ok + "|Password changed";
+        }
+
+        // Feedback and recommendations: the text the user sent, kept with who sent it.
+        string Note(Request r)
+        {
+            if (r.Session == null) return Failed + "|Not logged in";
+            lock (notes) notes.Add(r.Session.LoginId + ": " + r.At(0));
+            return Ok + "|Received";
         }
 
         // Orders carry the fields of 008's OrderBean under the client's names for them.

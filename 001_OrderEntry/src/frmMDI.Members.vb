@@ -7,8 +7,6 @@ Partial Class frmMDI
 
     Friend Const OpenOrderList As String = "OpenOrderList"
 
-    Friend Const OpenUserSettings As String = "OpenUserSettings"
-
     Friend Const ShowMarketMovement As String = "ShowMarketMovement"
 
     Friend WithEvents tmrLock As New System.Windows.Forms.Timer

@@ -522,7 +522,7 @@ Partial Public Class frmUser
     Friend WithEvents tapTradingRights As cmpTabPage
     Friend WithEvents ctlListTradingRights As ListTradingRights
     Friend WithEvents tapRightsLimits As cmpTabPage
-    Friend WithEvents ctlListRightLimits As ListRightLimits
+    Friend WithEvents ctlListRightLimits As UserConfiguration.ListRightLimits
     Friend WithEvents tapMarkToMarket As cmpTabPage
     Friend WithEvents ctlListMarkToMarket As ListMarkToMarket
     Friend WithEvents ctlCPCode As CPCode

@@ -82,8 +82,8 @@ Partial Public Class RightsLimits
 
 #Region " Start "
     ''' <summary>
-    ''' Runs after InitializeComponent: gives the parts' utility fields the shared instance and sets
-    ''' the fields' case, lengths and tags.
+    ''' Runs after InitializeComponent: gives the parts' utility fields the shared instance, sets
+    ''' the fields' case, lengths and tags, and joins the save and cancel buttons to their steps.
     ''' </summary>
     Private Sub InitializeControls()
         If LicenseManager.UsageMode = LicenseUsageMode.Designtime Then Exit Sub
@@ -91,6 +91,9 @@ Partial Public Class RightsLimits
         mobjUtilityEMS = _mnobjUtilClass
         mobjUtility = _mnobjUtilClass
         SetTextCase()
+        ' The page's submit and cancel steps are the clicks of its save and cancel buttons.
+        AddHandler btnSave.Click, AddressOf cmdSubmit_Click
+        AddHandler btnCancel.Click, AddressOf cmdCancel_Click
     End Sub
 
     ''' <summary>False on the first Load only.</summary>

@@ -140,90 +140,90 @@ Partial Public Class TradingRights
     ' Controls the code of this page names that the layout in InitializeComponent does not place.
     ' Those the page finds by name against the _cb... names of Constants.TradingRights have no
     ' events, so no _name backing field hides those names.
-    Friend WithEvents cbCM As GUI.cmpCombobox
-    Friend WithEvents cbCMBSE As GUI.cmpCombobox
-    Friend WithEvents cbEMSExchange As GUI.cmpCombobox
-    Friend WithEvents cbEMSMarket As GUI.cmpCombobox
-    Friend WithEvents cbEMSSegment As GUI.cmpCombobox
-    Friend cbExchange As GUI.cmpCombobox
-    Friend WithEvents cbFM As GUI.cmpCombobox
-    Friend WithEvents cbFMBSE As GUI.cmpCombobox
-    Friend WithEvents cbInstrument As GUI.cmpCombobox
-    Friend cbMarket As GUI.cmpCombobox
-    Friend cbMode As GUI.cmpCombobox
-    Friend WithEvents cbProfileList As GUI.cmpCombobox
-    Friend cbSegment As GUI.cmpCombobox
-    Friend WithEvents cbxCMIdTIFO As GUI.cmpCombobox
-    Friend WithEvents cbxCheckLevelTIFO As GUI.cmpCombobox
-    Friend WithEvents cbxClearingMemberTIFO As GUI.cmpCombobox
-    Friend WithEvents cbxExIdTIFO As GUI.cmpCombobox
-    Friend WithEvents cbxExchangeTIFO As GUI.cmpCombobox
-    Friend WithEvents cbxSegmentCodeTIFO As GUI.cmpCombobox
-    Friend WithEvents cbxSegmentIdTIFO As GUI.cmpCombobox
-    Friend WithEvents cbxSegmentTIFO As GUI.cmpCombobox
-    Friend WithEvents cbxSeriesTIFO As GUI.cmpCombobox
+    Friend WithEvents cbCM As System.Windows.Forms.ComboBox
+    Friend WithEvents cbCMBSE As System.Windows.Forms.ComboBox
+    Friend WithEvents cbEMSExchange As System.Windows.Forms.ComboBox
+    Friend WithEvents cbEMSMarket As System.Windows.Forms.ComboBox
+    Friend WithEvents cbEMSSegment As System.Windows.Forms.ComboBox
+    Friend cbExchange As System.Windows.Forms.ComboBox
+    Friend WithEvents cbFM As System.Windows.Forms.ComboBox
+    Friend WithEvents cbFMBSE As System.Windows.Forms.ComboBox
+    Friend WithEvents cbInstrument As System.Windows.Forms.ComboBox
+    Friend cbMarket As System.Windows.Forms.ComboBox
+    Friend cbMode As System.Windows.Forms.ComboBox
+    Friend WithEvents cbProfileList As System.Windows.Forms.ComboBox
+    Friend cbSegment As System.Windows.Forms.ComboBox
+    Friend WithEvents cbxCMIdTIFO As System.Windows.Forms.ComboBox
+    Friend WithEvents cbxCheckLevelTIFO As System.Windows.Forms.ComboBox
+    Friend WithEvents cbxClearingMemberTIFO As System.Windows.Forms.ComboBox
+    Friend WithEvents cbxExIdTIFO As System.Windows.Forms.ComboBox
+    Friend WithEvents cbxExchangeTIFO As System.Windows.Forms.ComboBox
+    Friend WithEvents cbxSegmentCodeTIFO As System.Windows.Forms.ComboBox
+    Friend WithEvents cbxSegmentIdTIFO As System.Windows.Forms.ComboBox
+    Friend WithEvents cbxSegmentTIFO As System.Windows.Forms.ComboBox
+    Friend WithEvents cbxSeriesTIFO As System.Windows.Forms.ComboBox
     Friend WithEvents cmbColorCode As GUI.cmpCombobox
-    Friend WithEvents cmbDealer As GUI.cmpCombobox
-    Friend WithEvents cmbInstrumentType As GUI.cmpCombobox
+    Friend WithEvents cmbDealer As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbInstrumentType As System.Windows.Forms.ComboBox
     Friend WithEvents cmbLowerStrikePrice As GUI.cmpCombobox
     Friend WithEvents cmbProfileProduct As GUI.cmpCombobox
-    Friend WithEvents cmbProfileTargetCategory As GUI.cmpCombobox
+    Friend WithEvents cmbProfileTargetCategory As System.Windows.Forms.ComboBox
     Friend WithEvents cmbProfileTargetExchange As GUI.cmpCombobox
-    Friend WithEvents cmbProfileTargetGroup As GUI.cmpCombobox
+    Friend WithEvents cmbProfileTargetGroup As System.Windows.Forms.ComboBox
     Friend WithEvents cmbProfileTargetMarket As GUI.cmpCombobox
-    Friend WithEvents cmbProfileTargetProduct As GUI.cmpCombobox
+    Friend WithEvents cmbProfileTargetProduct As System.Windows.Forms.ComboBox
     Friend WithEvents cmbProfileTargetSegment As GUI.cmpCombobox
-    Friend WithEvents cmpOptionFilter As GUI.cmpCombobox
+    Friend WithEvents cmpOptionFilter As System.Windows.Forms.ComboBox
     Friend WithEvents cmbStrikePrice As ContractSelector.ContractSelector
     Friend WithEvents cMarket As ContractSelector.ContractSelector
     Friend WithEvents cntProfileTargetScript As ContractSelector.ContractSelector
     Friend WithEvents txtContractTIFO As ContractSelector.ContractSelector
-    Friend WithEvents cmdLowerStrikePrice As GUI.cmpButton
-    Friend WithEvents cmdOK As GUI.cmpButton
-    Friend WithEvents cmdOTR As GUI.cmpButton
-    Friend WithEvents cmdProfileTarFetchBOID As GUI.cmpButton
+    Friend WithEvents cmdLowerStrikePrice As System.Windows.Forms.Button
+    Friend WithEvents cmdOK As System.Windows.Forms.Button
+    Friend WithEvents cmdOTR As System.Windows.Forms.Button
+    Friend WithEvents cmdProfileTarFetchBOID As System.Windows.Forms.Button
     Friend WithEvents cmdUpperStrikePrice As GUI.cmpButton
-    Friend WithEvents butAccept As GUI.cmpButton
-    Friend WithEvents chkProdPerm As GUI.cmpCheckbox
-    Friend WithEvents dompProfTarget As GUI.cmpCheckbox
+    Friend WithEvents butAccept As System.Windows.Forms.Button
+    Friend WithEvents chkProdPerm As System.Windows.Forms.CheckBox
+    Friend WithEvents dompProfTarget As System.Windows.Forms.CheckBox
     Friend WithEvents dtpProfileTarExpiry As System.Windows.Forms.DateTimePicker
-    Friend WithEvents grpTradingRightsDetail As GUI.cmpGroupBox
-    Friend WithEvents grpLoader As GUI.cmpGroupBox
-    Friend WithEvents tvPermissions As GUI.cmpGroupBox
-    Friend WithEvents lblBasicReadOnlyClm1TxtBox As GUI.cmpLabel
-    Friend WithEvents lblDailyReadOnlyTxtBox As GUI.cmpLabel
-    Friend WithEvents lblGroup As GUI.cmpLabel
-    Friend WithEvents lblProfileTargetExpDate As GUI.cmpLabel
-    Friend WithEvents lblProfileTargetInstName As GUI.cmpLabel
-    Friend WithEvents lblProfileTargetStrPrice As GUI.cmpLabel
-    Friend WithEvents lblProfileTargetTargetScrip As GUI.cmpLabel
+    Friend WithEvents grpTradingRightsDetail As System.Windows.Forms.GroupBox
+    Friend WithEvents grpLoader As System.Windows.Forms.GroupBox
+    Friend WithEvents tvPermissions As System.Windows.Forms.GroupBox
+    Friend WithEvents lblBasicReadOnlyClm1TxtBox As System.Windows.Forms.Label
+    Friend WithEvents lblDailyReadOnlyTxtBox As System.Windows.Forms.Label
+    Friend WithEvents lblGroup As System.Windows.Forms.Label
+    Friend WithEvents lblProfileTargetExpDate As System.Windows.Forms.Label
+    Friend WithEvents lblProfileTargetInstName As System.Windows.Forms.Label
+    Friend WithEvents lblProfileTargetStrPrice As System.Windows.Forms.Label
+    Friend WithEvents lblProfileTargetTargetScrip As System.Windows.Forms.Label
     Friend WithEvents lstRights As System.Windows.Forms.ListBox
     Friend lvTradingRightRestrictions As System.Windows.Forms.ListBox
-    Friend rbProfile As GUI.cmpRadioButton
+    Friend rbProfile As System.Windows.Forms.RadioButton
     Friend WithEvents rdbAllStrikePrice As GUI.cmpRadioButton
-    Friend WithEvents txtAccount As GUI.cmpTextbox
-    Friend WithEvents txtBackOfficeIdTIFO As GUI.cmpTextbox
-    Friend WithEvents txtDealerCode As GUI.cmpTextbox
-    Friend WithEvents txtExchange As GUI.cmpTextbox
-    Friend WithEvents txtExpiry As GUI.cmpTextbox
-    Friend WithEvents txtFrom As GUI.cmpTextbox
-    Friend WithEvents txtInstrument As GUI.cmpTextbox
-    Friend WithEvents txtLoginIdTIFO As GUI.cmpTextbox
-    Friend WithEvents txtOptionTypeMask As GUI.cmpTextbox
-    Friend WithEvents txtProfileIdTIFO As GUI.cmpTextbox
-    Friend WithEvents txtProfileNameTIFO As GUI.cmpTextbox
-    Friend WithEvents txtProfileNewBOID As GUI.cmpTextbox
-    Friend WithEvents txtProfileNewBankAcNo As GUI.cmpTextbox
-    Friend WithEvents txtProfileOldBOID As GUI.cmpTextbox
-    Friend WithEvents txtProfileOldBankAcNo As GUI.cmpTextbox
-    Friend WithEvents txtProfileTarNewBOID As GUI.cmpTextbox
-    Friend WithEvents txtProfileTarNewBankAcNo As GUI.cmpTextbox
-    Friend WithEvents txtProfileTarOldBOID As GUI.cmpTextbox
-    Friend WithEvents txtProfileTarOldBankAcNo As GUI.cmpTextbox
-    Friend WithEvents txtProfileTargetOldTraderId As GUI.cmpTextbox
-    Friend WithEvents txtProfileTargetScrip As GUI.cmpTextbox
-    Friend WithEvents txtSymbolTIFO As GUI.cmpTextbox
-    Friend WithEvents txtText As GUI.cmpTextbox
-    Friend WithEvents txtUserIdTIFO As GUI.cmpTextbox
-    Friend WithEvents txtUserMode As GUI.cmpTextbox
+    Friend WithEvents txtAccount As System.Windows.Forms.TextBox
+    Friend WithEvents txtBackOfficeIdTIFO As System.Windows.Forms.TextBox
+    Friend WithEvents txtDealerCode As System.Windows.Forms.TextBox
+    Friend WithEvents txtExchange As System.Windows.Forms.TextBox
+    Friend WithEvents txtExpiry As System.Windows.Forms.TextBox
+    Friend WithEvents txtFrom As System.Windows.Forms.TextBox
+    Friend WithEvents txtInstrument As System.Windows.Forms.TextBox
+    Friend WithEvents txtLoginIdTIFO As System.Windows.Forms.TextBox
+    Friend WithEvents txtOptionTypeMask As System.Windows.Forms.TextBox
+    Friend WithEvents txtProfileIdTIFO As System.Windows.Forms.TextBox
+    Friend WithEvents txtProfileNameTIFO As System.Windows.Forms.TextBox
+    Friend WithEvents txtProfileNewBOID As System.Windows.Forms.TextBox
+    Friend WithEvents txtProfileNewBankAcNo As System.Windows.Forms.TextBox
+    Friend WithEvents txtProfileOldBOID As System.Windows.Forms.TextBox
+    Friend WithEvents txtProfileOldBankAcNo As System.Windows.Forms.TextBox
+    Friend WithEvents txtProfileTarNewBOID As System.Windows.Forms.TextBox
+    Friend WithEvents txtProfileTarNewBankAcNo As System.Windows.Forms.TextBox
+    Friend WithEvents txtProfileTarOldBOID As System.Windows.Forms.TextBox
+    Friend WithEvents txtProfileTarOldBankAcNo As System.Windows.Forms.TextBox
+    Friend WithEvents txtProfileTargetOldTraderId As System.Windows.Forms.TextBox
+    Friend WithEvents txtProfileTargetScrip As System.Windows.Forms.TextBox
+    Friend WithEvents txtSymbolTIFO As System.Windows.Forms.TextBox
+    Friend WithEvents txtText As System.Windows.Forms.TextBox
+    Friend WithEvents txtUserIdTIFO As System.Windows.Forms.TextBox
+    Friend WithEvents txtUserMode As System.Windows.Forms.TextBox
 End Class

@@ -38,7 +38,7 @@ namespace TradingServer
         public string Named(string name) => Fields.Where(f => f.Key == name).Select(f => f.Value).FirstOrDefault() ?? "";
     }
 
-    class Server
+    partial class Server
     {
         /// <summary>
         /// The version check and the login compare the status field with the client's
@@ -81,6 +81,7 @@ namespace TradingServer
             servlets[OrderConstants.URL_LIST_TRADE] = TradeBook;
             servlets[OrderConstants.URL_LIST_ORDER_CURRENT_POSITION] = NetPosition;
             servlets[BroadcastMessageBean.URL_BROADCAST_SERVLET] = Broadcast;
+            AddAdminServlets();
             market.Changed += Publish;
         }
 

@@ -288,7 +288,7 @@ Partial Public Class SearchControl
             ' The value is a zero-based index into the combo, not a segment id. For example, "2"
             ' selects the third item. Empty text or an index outside 0 to Count-1 clears the
             ' selection. Text that is not numeric makes CType throw.
-            If Not Value Is Nothing AndAlso Value.Trim.Length > 0 AndAlso CType(Value, Integer) < cmbSegment.Items.Count AndAlso CType(Value, Integer) >= 0 Then
+            If Not Value Is Nothing AndAlso IsNumeric(Value) AndAlso CType(Value, Integer) < cmbSegment.Items.Count AndAlso CType(Value, Integer) >= 0 Then
                 cmbSegment.SelectedIndex = CType(Value, Integer)
             Else
                 cmbSegment.SelectedIndex = -1
@@ -563,9 +563,9 @@ Partial Public Class SearchControl
             End If
         End Get
         Set(ByVal Value As String)
-            ' The value is treated as a zero-based index. Empty text, an empty combo, or an index
-            ' at or above Count clears the selection.
-            If Not Value Is Nothing AndAlso Value.Trim.Length > 0 AndAlso cmbExchange.Items.Count > 0 AndAlso CDbl(Value) < cmbExchange.Items.Count Then
+            ' The value is treated as a zero-based index. Text that is no number, an empty combo, or
+            ' an index at or above Count clears the selection.
+            If Not Value Is Nothing AndAlso IsNumeric(Value) AndAlso cmbExchange.Items.Count > 0 AndAlso CDbl(Value) < cmbExchange.Items.Count Then
                 cmbExchange.SelectedIndex = CType(Value, Integer)
             Else
                 cmbExchange.SelectedIndex = -1
@@ -605,7 +605,7 @@ Partial Public Class SearchControl
         Set(ByVal Value As String)
             ' Same index rule as SelectedProductId: a numeric string picks a position. Empty text
             ' or an index out of range clears the selection.
-            If Not Value Is Nothing AndAlso Value.Trim.Length > 0 AndAlso CType(Value, Integer) < cmbSegment.Items.Count AndAlso CType(Value, Integer) >= 0 Then
+            If Not Value Is Nothing AndAlso IsNumeric(Value) AndAlso CType(Value, Integer) < cmbSegment.Items.Count AndAlso CType(Value, Integer) >= 0 Then
                 cmbSegment.SelectedIndex = CType(Value, Integer)
             Else
                 cmbSegment.SelectedIndex = -1
@@ -636,7 +636,7 @@ Partial Public Class SearchControl
         Set(ByVal Value As String)
             ' The value is a position in the market combo, not a market id. Empty text or an index
             ' out of range leaves no market selected.
-            If Not Value Is Nothing AndAlso Value.Trim.Length > 0 AndAlso CType(Value, Integer) < cmbMarket.Items.Count AndAlso CType(Value, Integer) >= 0 Then
+            If Not Value Is Nothing AndAlso IsNumeric(Value) AndAlso CType(Value, Integer) < cmbMarket.Items.Count AndAlso CType(Value, Integer) >= 0 Then
                 cmbMarket.SelectedIndex = CType(Value, Integer)
             Else
                 cmbMarket.SelectedIndex = -1
@@ -672,9 +672,9 @@ Partial Public Class SearchControl
             Return cmbBuySell.SelectedIndex
         End Get
         Set(ByVal Value As String)
-            ' An index outside the item range is ignored and the current selection is kept. A
-            ' Nothing value throws on Trim.
-            If Value.Trim.Length > 0 Then
+            ' An index outside the item range, or a text that is no number (the designers' "All"),
+            ' is ignored and the current selection is kept.
+            If IsNumeric(Value) Then
                 If cmbBuySell.Items.Count > CType(Value, Integer) And CType(Value, Integer) >= 0 Then
                     cmbBuySell.SelectedIndex = CType(Value, Integer)
                 End If

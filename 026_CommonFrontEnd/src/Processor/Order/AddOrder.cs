@@ -83,7 +83,7 @@ namespace CommonFrontEnd.Processor.Order
 
                 }
                 else
-                    MessageBox.Show(Constants.MaximumOrderTosend);
+                    ShowMaximumOrderTosend();
             }
             catch (Exception exp)
             {
@@ -139,7 +139,7 @@ namespace CommonFrontEnd.Processor.Order
                     eOrderRequest = this.ConvertBOWRequestMessage(oOrderModel);
                 }
                 else
-                    MessageBox.Show(Constants.MaximumOrderTosend);
+                    ShowMaximumOrderTosend();
             }
             catch (Exception exp)
             {
@@ -410,7 +410,7 @@ namespace CommonFrontEnd.Processor.Order
                         // and exits the application.
                         if (MemoryManager.OrderDictionary.ContainsKey(strDictKey) && objOrder.OrderAction == Constants.AmendOrder)
                         {
-                            MessageBox.Show(Constants.OrderExistMessage, Constants.Warning, MessageBoxButton.OK, MessageBoxImage.Error);
+                            ShowOrderExistMessage();
                             MainWindowVM.ExitApplication();
                         }
 
@@ -566,6 +566,18 @@ namespace CommonFrontEnd.Processor.Order
                 if (oOrderReply != null)
                     RemoveFromDummyOrderMemory(oOrderReply.MessageTag);
             }
+        }
+
+        // The message boxes (WPF) are methods of their own, so that the callers load where the
+        // screens can't.
+        private static void ShowMaximumOrderTosend()
+        {
+            MessageBox.Show(Constants.MaximumOrderTosend);
+        }
+
+        private static void ShowOrderExistMessage()
+        {
+            MessageBox.Show(Constants.OrderExistMessage, Constants.Warning, MessageBoxButton.OK, MessageBoxImage.Error);
         }
     } 
 }

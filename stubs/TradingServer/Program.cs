@@ -38,7 +38,7 @@ namespace TradingServer
         public string Named(string name) => Fields.Where(f => f.Key == name).Select(f => f.Value).FirstOrDefault() ?? "";
     }
 
-    class Server
+    partial class Server
     {
         /// <summary>
         /// The version check and the login compare the status field with the client's
@@ -86,6 +86,7 @@ namespace TradingServer
             servlets[ChangePassword.SERVLET_NAME_PASSWORD] = r => ChangeOf(passwords, r);
             servlets[ChangePassword.SERVLET_NAME_TRANS_PASSWORD] = r => ChangeOf(transactionPasswords, r);
             servlets["FeedBack"] = servlets["ClientWebService"] = Note;
+            AddAdminServlets();
             market.Changed += Publish;
         }
 

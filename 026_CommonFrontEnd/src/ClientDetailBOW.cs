@@ -1,4 +1,4 @@
-namespace CommonFrontEnd
+namespace CommonFrontEnd.ViewModel.Order
 {
     using CommonFrontEnd.Common;
     using CommonFrontEnd.Model;
@@ -9,7 +9,7 @@ namespace CommonFrontEnd
     using System;
     using System.Windows.Input;
 
-    partial class ClientDetailBOW : BaseViewModel
+    partial class OrderEntryVM : BaseViewModel
     {
         #region Events 
 

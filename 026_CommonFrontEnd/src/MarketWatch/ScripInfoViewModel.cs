@@ -1,3 +1,4 @@
+using MarketWatch;
 using CommonFrontEnd.Common;
 using static CommonFrontEnd.Common.Enumerations.Order;
 using CommonFrontEnd.SharedMemories;
@@ -6,9 +7,9 @@ using System.Linq;
 using static CommonFrontEnd.SharedMemories.MasterSharedMemory;
 
 
-namespace MarketWatch
+namespace CommonFrontEnd.ViewModel.Order
 {
-    internal partial class ScripInfoViewModel
+    internal partial class OrderEntryVM
     {
         private void LoadScripDetails()
         {

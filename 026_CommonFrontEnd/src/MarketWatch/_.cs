@@ -1,3 +1,4 @@
+using MarketWatch;
 using System;
 using System.Linq;
 using static CommonFrontEnd.Common.Enumerations;
@@ -5,9 +6,9 @@ using CommonFrontEnd.Common;
 using CommonFrontEnd.SharedMemories;
 using SocketConnection;
 
-namespace MarketWatch
+namespace CommonFrontEnd.ViewModel.Order
 {
-    partial class 쌊 : CommonFrontEnd.ViewModel.BaseViewModel
+    partial class OrderEntryVM : CommonFrontEnd.ViewModel.BaseViewModel
     {
         /// <summary>
         /// Resolves the scrip identifier for the current ZALVITRO selection (segment, instrument type,

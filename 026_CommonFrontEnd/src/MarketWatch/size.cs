@@ -1,3 +1,4 @@
+using MarketWatch;
 using System;
 using System.Collections.Generic;
 using System.Linq;
@@ -13,9 +14,9 @@ using static CommonFrontEnd.Common.Enumerations;
 using static CommonFrontEnd.Common.Enumerations.Order;
 using CommonFrontEnd.Global;
 
-namespace MarketWatch
+namespace CommonFrontEnd.ViewModel.Order
 {
-    partial class size : BaseViewModel
+    partial class OrderEntryVM : BaseViewModel
     {
         #region variable
 

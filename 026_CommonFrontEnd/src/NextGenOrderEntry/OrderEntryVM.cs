@@ -16,10 +16,11 @@ using Utilities;
 using CommonFunctions = CommonFrontEnd.Common.CommonFunctions;
 using SharedMemories = CommonFrontEnd.SharedMemories;
 
-namespace NextGenOrderEntry
+namespace CommonFrontEnd.ViewModel.Order
 {
     // The login session (MarketWatch.Shared.SessionData) read under another name.
     using OrderEntry = MarketWatch.Shared.SessionData;
+    using Order = CommonFrontEnd.Common.Enumerations.Order;
     partial class OrderEntryVM : CommonFrontEnd.ViewModel.BaseViewModel
     {
         #region Properties

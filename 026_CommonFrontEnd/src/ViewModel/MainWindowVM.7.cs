@@ -26,6 +26,8 @@ using System.Runtime.InteropServices;
 using CommonFrontEnd.ViewModel.Institution;
 using System.ComponentModel;
 using System.Reflection;
+// The order entry view model, read under the name of its normal window.
+using NormalOrderVM = CommonFrontEnd.ViewModel.Order.OrderEntryVM;
 
 #endregion Using Directives
 

@@ -22,6 +22,8 @@ using CommonFrontEnd.ViewModel.Order;
 using Renci.SshNet;
 using Utilities;
 using CommonFunctions = CommonFrontEnd.Common.CommonFunctions;
+// The order entry view model, read under the name of its normal window.
+using NormalOrderEntryVM = CommonFrontEnd.ViewModel.Order.OrderEntryVM;
 
 namespace CommonFrontEnd.ViewModel
 {

@@ -23,6 +23,8 @@ using System.Windows;
 using System.Windows.Input;
 using static CommonFrontEnd.Common.Enumerations.Order;
 using static System.Windows.Application;
+// The order entry view model, read under the name of its normal window.
+using NormalOrderEntryVM = CommonFrontEnd.ViewModel.Order.OrderEntryVM;
 
 
 namespace CommonFrontEnd.ViewModel

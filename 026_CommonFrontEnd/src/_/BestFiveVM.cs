@@ -1,3 +1,4 @@
+using 슥;
 using System;
 using System.Collections.Generic;
 using System.Linq;
@@ -5,9 +6,9 @@ using System.Timers;
 using System.Windows;
 using System.Windows.Input;
 
-namespace 슥
+namespace CommonFrontEnd.ViewModel.Order
 {
-    internal partial class 쌊 : CommonFrontEnd.ViewModel.BaseViewModel
+    internal partial class OrderEntryVM : CommonFrontEnd.ViewModel.BaseViewModel
     {
         #region<<<Methods>>>
 

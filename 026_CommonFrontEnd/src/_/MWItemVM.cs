@@ -1,3 +1,4 @@
+using 슥;
 using BroadcastReceiver;
 using BroadcastMaster;
 using SubscribeList;
@@ -13,10 +14,10 @@ using CommonFrontEnd.View;
 using CommonFrontEnd.Global;
 using Common = CommonFrontEnd.Common;
 
-namespace 슥
+namespace CommonFrontEnd.ViewModel.Order
 {
     using Constants = CommonFrontEnd.Constants;
-    partial class 쌊 : BaseViewModel
+    partial class OrderEntryVM : BaseViewModel
     {
         /// <summary>
         /// Any open normal order entry window is re-registered in the windows dictionary before the

@@ -1,3 +1,4 @@
+using 슥;
 using System;
 using CommonFrontEnd.Common;
 using static CommonFrontEnd.Common.Enumerations.Order;
@@ -11,9 +12,9 @@ using CommonFrontEnd.SharedMemories;
 using Common = CommonFrontEnd.Common;
 using Validations = CommonFrontEnd.Common.Validations;
 
-namespace 슥
+namespace CommonFrontEnd.ViewModel.Order
 {
-    internal partial class 쌊 : BaseViewModel
+    internal partial class OrderEntryVM : BaseViewModel
         {
         /// <summary>
         /// Validates a new stop-loss order in a fixed sequence and stops at the first failure,

@@ -1,4 +1,5 @@
-namespace 슥
+using 슥;
+namespace CommonFrontEnd.ViewModel.Order
 {
     using CommonFrontEnd.Common;
     using static CommonFrontEnd.Common.Enumerations;

@@ -1,4 +1,5 @@
-namespace 슥
+using 슥;
+namespace CommonFrontEnd.ViewModel.Order
 {
     using Properties = CommonFrontEnd.Properties;
     using System;
@@ -14,7 +15,7 @@ namespace 슥
     using CommonFrontEnd.ViewModel.Profiling;
     using Common = CommonFrontEnd.Common;
 
-    internal partial class 쌊 : BaseViewModel
+    internal partial class OrderEntryVM : BaseViewModel
     {
         private void OnClientSelectionChanged()
         {

@@ -1,3 +1,4 @@
+using 슥;
 using ScripDetails = BroadcastReceiver.ScripDetails;
 using CommonDialog;
 using CommonFrontEnd.Common;
@@ -12,9 +13,9 @@ using Utilities;
 using CommonFunctions = CommonFrontEnd.Common.CommonFunctions;
 using MessageBox = System.Windows.MessageBox;
 
-namespace  슥
+namespace CommonFrontEnd.ViewModel.Order
 {
-    partial class OrderWindowVM : BaseViewModel
+    partial class OrderEntryVM : BaseViewModel
     {
         /// <summary>
         /// Fills the rate field from the top level of the live market depth for the selected

@@ -1,6 +1,7 @@
 using System;
 using System.Collections.Generic;
 using System.Linq;
+using 슥;
 using BroadcastReceiver;
 using CommonFrontEnd.Common;
 using CommonFrontEnd.Model.Profiling;
@@ -9,9 +10,9 @@ using CommonFrontEnd.SharedMemories;
 using CommonFrontEnd.ViewModel;
 using ClientMaster = CommonFrontEnd.SharedMemories.MasterSharedMemory.ClientMaster;
 
-namespace 슥
+namespace CommonFrontEnd.ViewModel.Order
 {
-    internal partial class 쌊 : BaseViewModel
+    internal partial class OrderEntryVM : BaseViewModel
     {
         private sealed partial class mq
         {
@@ -483,7 +484,7 @@ namespace 슥
         {
             public ScripWiseDetailPositionModel position;
 
-            public 쌊 owner;
+            public OrderEntryVM owner;
 
             public ScripWisePositionClientFilter()
             {
@@ -516,7 +517,7 @@ namespace 슥
         {
             public CWSWDetailPositionModel position;
 
-            public 쌊 owner;
+            public OrderEntryVM owner;
 
             public ClientScripPositionClientFilter()
             {

@@ -1,4 +1,5 @@
-namespace 슥
+using 슥;
+namespace CommonFrontEnd.ViewModel.Order
 {
     using CommonFrontEnd.SharedMemories;
     using CommonFrontEnd.ViewModel;
@@ -9,7 +10,7 @@ namespace 슥
     using System.Windows;
     using System.Windows.Media;
 
-    internal partial class 쌊 : BaseViewModel
+    internal partial class OrderEntryVM : BaseViewModel
     {
         #region Nested types
 
@@ -311,13 +312,13 @@ namespace 슥
         private sealed class ExpiryContext
         {
             public string Expiry;
-            public 쌊 Owner;
+            public OrderEntryVM Owner;
         }
 
         private sealed class DerivativeStrikeFilter
         {
             public long StrikePrice;
-            public 쌊.ExpiryContext Context;
+            public OrderEntryVM.ExpiryContext Context;
 
             /// <summary>
             /// Expiry is compared as text, ignoring case and surrounding spaces on both sides.
@@ -329,7 +330,7 @@ namespace 슥
         private sealed class DerivativeStrategyStrikeFilter
         {
             public long StrikePrice;
-            public 쌊.ExpiryContext Context;
+            public OrderEntryVM.ExpiryContext Context;
 
             internal bool Matches(CommonFrontEnd.SharedMemories.DerivativeMasterBase a) => a.UnderlyingAsset == Context.Owner.UnderAssetSelected && a.StrategyID == Context.Owner.StrategyID && a.ExpiryDate.Trim().ToUpper() == Context.Expiry.ToUpper().Trim() && a.StrikePrice == StrikePrice;
         }
@@ -337,7 +338,7 @@ namespace 슥
         private sealed class CurrencyStrikeFilter
         {
             public long StrikePrice;
-            public 쌊.ExpiryContext Context;
+            public OrderEntryVM.ExpiryContext Context;
 
             /// <summary>
             /// Any StrategyID of 0 or below passes here, not only -1 as in ExpiryFilter.
@@ -348,7 +349,7 @@ namespace 슥
         private sealed class CurrencyStrategyStrikeFilter
         {
             public long StrikePrice;
-            public 쌊.ExpiryContext Context;
+            public OrderEntryVM.ExpiryContext Context;
 
             internal bool Matches(CommonFrontEnd.SharedMemories.CurrencyMasterBase a) => a.UnderlyingAsset == Context.Owner.UnderAssetSelected && a.StrategyID == Context.Owner.StrategyID && a.ExpiryDate.Trim().ToUpper() == Context.Expiry.ToUpper().Trim() && a.StrikePrice == StrikePrice;
         }
@@ -356,7 +357,7 @@ namespace 슥
         private sealed class CommodityStrikeFilter
         {
             public long StrikePrice;
-            public 쌊.ExpiryContext Context;
+            public OrderEntryVM.ExpiryContext Context;
 
             /// <summary>
             /// Context.Expiry is not used. The commodity expiry is DisplayExpiry, compared exactly
@@ -413,7 +414,7 @@ namespace 슥
 
         /// <summary>
         /// Yields every object of type T0 under Source, taking visual children in index order. A
-        /// child that is a T0 is yielded first, and then the items of 쌊.슥&lt;T0&gt; for that child
+        /// child that is a T0 is yielded first, and then the items of OrderEntryVM.슥&lt;T0&gt; for that child
         /// are walked. A child that is not a T0 is never yielded itself, but its items are still
         /// walked.
         /// </summary>
@@ -483,7 +484,7 @@ namespace 슥
                         // into that child.
                         case 1:
                             _state = -1;
-                            _descendants = 쌊.슥<T0>(_child).GetEnumerator();
+                            _descendants = OrderEntryVM.슥<T0>(_child).GetEnumerator();
                             _state = -3;
                             break;
 
@@ -522,7 +523,7 @@ namespace 슥
                             }
 
                             // A child that is not T0 is not yielded but is still walked.
-                            _descendants = 쌊.슥<T0>(_child).GetEnumerator();
+                            _descendants = OrderEntryVM.슥<T0>(_child).GetEnumerator();
                             _state = -3;
                         }
 

@@ -1,3 +1,4 @@
+using 슥;
       using CommonFrontEnd.ViewModel;
 using System;
 using System.Collections.Generic;
@@ -13,9 +14,9 @@ using static CommonFrontEnd.Common.Enumerations.Order;
 using CommonFrontEnd.Model;
 using CommonFrontEnd.View.Order;
 
-namespace 슥
+namespace CommonFrontEnd.ViewModel.Order
 {
-    internal partial class 쌊 : BaseViewModel
+    internal partial class OrderEntryVM : BaseViewModel
     {
         /// <summary>
         /// Each command is created on first access and the same instance is returned afterwards, so
@@ -213,7 +214,7 @@ namespace 슥
         /// A static reference to an instance of this class, visible to all code in the assembly
         /// that uses this type.
         /// </summary>
-        public static 쌊 쌓슱;
+        public static OrderEntryVM 쌓슱;
 
         private string 쌓시;
         private string 쌓슪;

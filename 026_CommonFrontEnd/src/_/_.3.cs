@@ -1,3 +1,4 @@
+using 슥;
 using System;
 using System.Linq;
 using System.Windows;
@@ -7,9 +8,9 @@ using CommonFrontEnd.Global;
 using CommonFrontEnd.View.Order;
 using CommonFrontEnd.ViewModel;
 
-namespace 슥
+namespace CommonFrontEnd.ViewModel.Order
 {
-	internal partial class 쌊 : BaseViewModel
+	internal partial class OrderEntryVM : BaseViewModel
 	{
 		/// <summary>
 		/// Switches the entry screen between sell and buy from a key parameter; either of two

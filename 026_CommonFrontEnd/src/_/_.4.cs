@@ -1,14 +1,15 @@
+using 슥;
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
 using System.Linq;
 using System.Windows;
 
-namespace 슥
+namespace CommonFrontEnd.ViewModel.Order
 {
 	using 쌐 = global::b.wn;
 
-	internal partial class 쌊 : CommonFrontEnd.ViewModel.BaseViewModel
+	internal partial class OrderEntryVM : CommonFrontEnd.ViewModel.BaseViewModel
 	{
 		/// <summary>
 		/// Resolves the typed short client ID to a client name and client type. It looks in the

@@ -1,3 +1,4 @@
+using 슥;
 using CommonFrontEnd.Common;
 using CommonFrontEnd.SharedMemories;
 using System;
@@ -6,9 +7,9 @@ using System.Globalization;
 using System.Linq;
 using Order = CommonFrontEnd.Common.Enumerations.Order;
 
-namespace 슥
+namespace CommonFrontEnd.ViewModel.Order
 {
-    internal partial class 쌊 : CommonFrontEnd.ViewModel.BaseViewModel
+    internal partial class OrderEntryVM : CommonFrontEnd.ViewModel.BaseViewModel
     {
         /// <summary>
         /// Fills ExpDateLst for the segment named by a, the selected instrument type and

@@ -1,11 +1,12 @@
+using 슥;
 using CommonFrontEnd.Common;
 using CommonFrontEnd.SharedMemories;
 using System;
 using System.Linq;
 
-namespace 슥
+namespace CommonFrontEnd.ViewModel.Order
 {
-    internal partial class 쌊 : CommonFrontEnd.ViewModel.BaseViewModel
+    internal partial class OrderEntryVM : CommonFrontEnd.ViewModel.BaseViewModel
     {
         #region Methods
         /// <summary>
@@ -118,7 +119,7 @@ namespace 슥
                             // wins among several matches depends on the dictionary's enumeration
                             // order.
                             foreach (var tokenScripMapping in MasterSharedMemory.objMasterDerivativeDictBaseZALVITRO.Values.Cast<DerivativeMasterBase>().Where(filter.슥)
-                                 .Select(mq.싟싯실.쌄))
+                                 .Select(mq.싟싯실.SelectDerivative1))
                             {
                                 // Weekly contracts are skipped unless the weekly-series checkbox
                                 // is ticked.
@@ -139,7 +140,7 @@ namespace 슥
                             filter.싟싮쌛 = Convert.ToInt64(optPrice * 100).ToString();
 
                             foreach (var tokenScripMapping in MasterSharedMemory.objMasterDerivativeDictBaseZALVITRO.Values.Cast<DerivativeMasterBase>().Where(filter.싟)
-                                 .Select(mq.싟싯실.싴))
+                                 .Select(mq.싟싯실.SelectDerivative2))
                             {
                                 if (!WeeklySeriesChk && tokenScripMapping.ContractType == weeklyContractType) continue;
                                 if (SelectedSeriesType == b.wn.쌢싓() && tokenScripMapping.ComplexInstrumentType == complexInstrumentType) continue;
@@ -155,7 +156,7 @@ namespace 슥
                             // Futures are matched without a strike, so the entered strike is left
                             // unscaled here.
                             foreach (var tokenScripMapping in MasterSharedMemory.objMasterDerivativeDictBaseZALVITRO.Values.Cast<DerivativeMasterBase>().Where(filter.신)
-                                 .Select(mq.싟싯실.싦))
+                                 .Select(mq.싟싯실.SelectDerivative3))
                             {
                                 if (!WeeklySeriesChk && tokenScripMapping.ContractType == weeklyContractType) continue;
                                 if (SelectedSeriesType == b.wn.쌢싓() && tokenScripMapping.ComplexInstrumentType == complexInstrumentType) continue;
@@ -229,7 +230,7 @@ namespace 슥
                             filter.싟싮쌛 = Convert.ToInt64(optPrice * 10000).ToString();
 
                             foreach (var tokenScripMapping in MasterSharedMemory.objMasterCurrencyDictBaseZALVITRO.Values.Cast<CurrencyMasterBase>().Where(filter.슥)
-                                 .Select(mq.싟싯실.쌄))
+                                 .Select(mq.싟싯실.SelectCurrency1))
                             {
                                 if (!WeeklySeriesChk && tokenScripMapping.ContractType == weeklyContractType) continue;
                                 if (SelectedSeriesType == b.wn.쌢싓() && tokenScripMapping.ComplexInstrumentType == complexInstrumentType) continue;
@@ -245,7 +246,7 @@ namespace 슥
                             filter.싟싮쌛 = Convert.ToInt64(optPrice * 10000).ToString();
 
                             foreach (var tokenScripMapping in MasterSharedMemory.objMasterCurrencyDictBaseZALVITRO.Values.Cast<CurrencyMasterBase>().Where(filter.싟)
-                                 .Select(mq.싟싯실.싴))
+                                 .Select(mq.싟싯실.SelectCurrency2))
                             {
                                 if (!WeeklySeriesChk && tokenScripMapping.ContractType == weeklyContractType) continue;
                                 if (SelectedSeriesType == b.wn.쌢싓() && tokenScripMapping.ComplexInstrumentType == complexInstrumentType) continue;
@@ -260,7 +261,7 @@ namespace 슥
                         else if (IntrTypeSelected == CommonFrontEnd.Common.Enumerations.Order.CurrInstrumentType.Future.ToString())
                         {
                             foreach (var tokenScripMapping in MasterSharedMemory.objMasterCurrencyDictBaseZALVITRO.Values.Cast<CurrencyMasterBase>().Where(filter.신)
-                                 .Select(mq.싟싯실.싦))
+                                 .Select(mq.싟싯실.SelectCurrency3))
                             {
                                 if (!WeeklySeriesChk && tokenScripMapping.ContractType == weeklyContractType) continue;
                                 if (SelectedSeriesType == b.wn.쌢싓() && tokenScripMapping.ComplexInstrumentType == complexInstrumentType) continue;
@@ -321,7 +322,7 @@ namespace 슥
                             // ContractTokenNum, so this loop cannot share code with the other
                             // segments.
                             foreach (var tokenScripMapping in MasterSharedMemory.objMasterCommodityDictBaseZALVITRO.Values.Cast<ZALVITROCommodityMasterBaseCO>().Where(filter.슥)
-                                 .Select(mq.싟싯실.싎))
+                                 .Select(mq.싟싯실.SelectCommodity1))
                             {
                                 if (SelectedSeriesType == b.wn.쌢싓() && tokenScripMapping.ComplexInstrumentType == complexInstrumentType) continue;
                                 if (SelectedSeriesType == b.wn.시슭() && tokenScripMapping.ComplexInstrumentType != complexInstrumentType) continue;
@@ -334,7 +335,7 @@ namespace 슥
                         else if (IntrTypeSelected == CommonFrontEnd.Common.Enumerations.Order.ZALVITROCommodityInstrumentType.Future.ToString())
                         {
                             foreach (var tokenScripMapping in MasterSharedMemory.objMasterCommodityDictBaseZALVITRO.Values.Cast<ZALVITROCommodityMasterBaseCO>().Where(filter.싟)
-                                  .Select(mq.싟싯실.싰))
+                                  .Select(mq.싟싯실.SelectCommodity2))
                             {
                                 if (SelectedSeriesType == b.wn.쌢싓() && tokenScripMapping.ComplexInstrumentType == complexInstrumentType) continue;
                                 if (SelectedSeriesType == b.wn.시슭() && tokenScripMapping.ComplexInstrumentType != complexInstrumentType) continue;

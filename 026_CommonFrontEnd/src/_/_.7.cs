@@ -1,3 +1,4 @@
+using 슥;
 using System;
 using System.Collections.Generic;
 using System.ComponentModel;
@@ -11,9 +12,9 @@ using CommonFrontEnd.ViewModel;
 
 using static CommonFrontEnd.Common.Enumerations.Order;
 
-namespace 슥
+namespace CommonFrontEnd.ViewModel.Order
 {
-    internal partial class 쌊 : BaseViewModel
+    internal partial class OrderEntryVM : BaseViewModel
     {
         #region Scrip Variables
 
@@ -230,7 +231,7 @@ namespace 슥
         public RelayCommand Window_Loaded
         {
             // Lazily creates the command once and caches it in the backing field.
-            get { return 쌓싓 ?? (쌓싓 = new RelayCommand(this.슬)); }
+            get { return 쌓싓 ?? (쌓싓 = new RelayCommand(this.슪)); }
         }
 
         /// <summary>

@@ -1,3 +1,4 @@
+using 슥;
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
@@ -16,10 +17,10 @@ using System.Speech.Synthesis;
 using System.Data;
 using static CommonFrontEnd.Common.Enumerations.Order;
 
-namespace 슥
+namespace CommonFrontEnd.ViewModel.Order
 {
     using Resources = CommonFrontEnd.Resources;
-    internal partial class 쌊 : CommonFrontEnd.ViewModel.BaseViewModel
+    internal partial class OrderEntryVM : CommonFrontEnd.ViewModel.BaseViewModel
     {
         /// <summary>
         /// Rebuilds the contract name and code lists for segment A_0 from the ZALVITRO master

@@ -8,14 +8,15 @@ using System;
 using System.Collections.Concurrent;
 using System.Collections.Generic;
 using System.Linq;
+using 슥;
 using System.Runtime.CompilerServices;
 using System.Threading;
 using System.Windows;
 using System.Windows.Threading;
 
-namespace 슥
+namespace CommonFrontEnd.ViewModel.Order
 {
-    internal partial class 쌊 : BaseViewModel
+    internal partial class OrderEntryVM : BaseViewModel
     {
         [Serializable]
         private sealed partial class mq
@@ -448,10 +449,10 @@ namespace 슥
 
             internal void 슥(object state)
             {
-                // Forwards the posted state object to 쌊.슶 unchanged. The static method on the
+                // Forwards the posted state object to OrderEntryVM.슶 unchanged. The static method on the
                 // outer class does the work, and this instance method only gives it a
                 // SendOrPostCallback-compatible target.
-                쌊.슶(state);
+                OrderEntryVM.슶(state);
             }
 
             internal bool 슥(KeyValuePair<long, BowClientProfilingModel> entry)
@@ -478,18 +479,18 @@ namespace 슥
                 // Application.Current.Windows may only be read on the UI thread, so this runs as a
                 // SendOrPostCallback posted to the dispatcher's context rather than on the
                 // caller's thread. The state argument is ignored. If no order-entry window is
-                // open, FirstOrDefault stores null, so readers of 쌊.쌖쌄 must check for null before
+                // open, FirstOrDefault stores null, so readers of OrderEntryVM.쌖쌄 must check for null before
                 // using it. If several are open, only the first in the application's window
                 // collection is kept, and that order is not the on-screen stacking order.
-                쌊.쌖쌄 = Application.Current.Windows.OfType<NormalOrderEntry>().FirstOrDefault();
+                OrderEntryVM.쌖쌄 = Application.Current.Windows.OfType<NormalOrderEntry>().FirstOrDefault();
             }
 
             internal void 신(object state)
             {
-                // Same lookup as the other callback, under a second name. Both overwrite 쌊.쌖쌄 with
+                // Same lookup as the other callback, under a second name. Both overwrite OrderEntryVM.쌖쌄 with
                 // whatever window is open when the callback runs, so the last callback to run
                 // wins. A null result also clears any window reference stored earlier.
-                쌊.쌖쌄 = Application.Current.Windows.OfType<NormalOrderEntry>().FirstOrDefault();
+                OrderEntryVM.쌖쌄 = Application.Current.Windows.OfType<NormalOrderEntry>().FirstOrDefault();
             }
 
             internal bool 신(KeyValuePair<long, BowClientProfilingModel> entry)

@@ -10,6 +10,7 @@ using System.ComponentModel;
 using System.Data;
 using Finisar.SQLite;
 using System.Linq;
+using 심 = CommonFrontEnd.Model.ScripHelpZALVITROModel;
 
 namespace 슥
 {

@@ -1,3 +1,4 @@
+using 슥;
 using SocketConnection;
 using System;
 using System.Linq;
@@ -16,9 +17,9 @@ using Utilities;
 using CommonFrontEnd.SharedMemories;
 using CommonFrontEnd.View.Order;
 using BroadcastHelper;
-namespace 슥
+namespace CommonFrontEnd.ViewModel.Order
 {
-    internal partial class 쌊 : CommonFrontEnd.ViewModel.BaseViewModel
+    internal partial class OrderEntryVM : CommonFrontEnd.ViewModel.BaseViewModel
     {
         /// <summary>
         /// Validates the order entered on this screen and, only if every check passes or the user

@@ -1,3 +1,4 @@
+using 슥;
 using CommonFrontEnd.Common;
 using static CommonFrontEnd.Common.Enumerations;
 using CommonFrontEnd.SharedMemories;
@@ -8,9 +9,9 @@ using System.Linq;
 using System.Windows;
 using System.Windows.Controls;
 
-namespace 슥
+namespace CommonFrontEnd.ViewModel.Order
 {
-    internal partial class 쌊 : CommonFrontEnd.ViewModel.BaseViewModel
+    internal partial class OrderEntryVM : CommonFrontEnd.ViewModel.BaseViewModel
     {
         /// <summary>
         /// Fills the underlying-asset, contract-id and token pickers for the chosen segment and

@@ -1,12 +1,13 @@
+using 슥;
 using System;
 using System.Collections.ObjectModel;
 using System.Linq;
 using CommonFrontEnd.Common;
 using CommonFrontEnd.SharedMemories;
 
-namespace 슥
+namespace CommonFrontEnd.ViewModel.Order
 {
-    internal partial class 쌊 : CommonFrontEnd.ViewModel.BaseViewModel 
+    internal partial class OrderEntryVM : CommonFrontEnd.ViewModel.BaseViewModel 
     {
         /// <summary>
         /// Rebuilds StkPrcLst for the segment named by ex and the current instrument type,

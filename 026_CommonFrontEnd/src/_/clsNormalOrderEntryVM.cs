@@ -1,3 +1,4 @@
+using 슥;
 using System;
 using System.Linq;
 using System.Windows;
@@ -14,9 +15,9 @@ using Global = CommonFrontEnd.Global;
 
 
 
-namespace 슥
+namespace CommonFrontEnd.ViewModel.Order
 {
-    internal partial class 쌊 : BaseViewModel
+    internal partial class OrderEntryVM : BaseViewModel
     {
         #region PrivateMethods
         /// <summary>

@@ -1,7 +1,8 @@
-namespace MarketWatch.Ordering {
+using MarketWatch;
+namespace CommonFrontEnd.ViewModel.Order {
 	using static b.wn;
 
-	partial class OrderEntryViewModel : CommonFrontEnd.ViewModel.BaseViewModel {
+	partial class OrderEntryVM : CommonFrontEnd.ViewModel.BaseViewModel {
 		/// <summary>
 		/// Records the selected client type for the current segment in the shared order details,
 		/// one field per segment. The segments do not all map the same way. Equity, Debt and EGR

@@ -19,7 +19,7 @@ namespace CommonFrontEnd.View.Order
         {
             this.InitializeComponent();
 
-            DataContext = global::슥.쌊.GetInstance;
+            DataContext = ViewModel.Order.OrderEntryVM.GetInstance;
             Owner = Application.Current.MainWindow;
             SourceInitialized += Window_SourceInitialized;
         }

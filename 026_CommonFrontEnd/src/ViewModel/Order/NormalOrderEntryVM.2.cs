@@ -12,7 +12,7 @@ using System.Windows.Input;
 
 namespace CommonFrontEnd.ViewModel.Order
 {
-    partial class NormalOrderEntryVM : BaseViewModel
+    partial class OrderEntryVM : BaseViewModel
     {
         #region private_methods
 

@@ -7,7 +7,7 @@ using CommonFrontEnd.Model.Order;
 
 namespace CommonFrontEnd.ViewModel.Order
 {
-    internal partial class NormalOrderEntryVM : BaseViewModel
+    internal partial class OrderEntryVM : BaseViewModel
     {
         /// <summary>
         /// Handles the stop-loss market submit. The checks run in a fixed chain, and the first one

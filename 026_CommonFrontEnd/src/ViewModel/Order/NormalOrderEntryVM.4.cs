@@ -13,7 +13,7 @@ using System.Windows.Controls;
 using UserControl = System.Windows.Controls.UserControl;
 namespace CommonFrontEnd.ViewModel.Order
 {
-    partial class NormalOrderEntryVM : BaseViewModel
+    partial class OrderEntryVM : BaseViewModel
     {
         /// <summary>
         /// Handles submit for a stop-loss limit order. Each validation step clears

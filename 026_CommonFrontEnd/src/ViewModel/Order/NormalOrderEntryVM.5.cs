@@ -13,7 +13,7 @@ using static CommonFrontEnd.Common.Enumerations.Order;
 
 namespace CommonFrontEnd.ViewModel.Order
 {
-    partial class NormalOrderEntryVM : BaseViewModel
+    partial class OrderEntryVM : BaseViewModel
     {
         /// <summary>
         /// Block Deal Submit Button Click

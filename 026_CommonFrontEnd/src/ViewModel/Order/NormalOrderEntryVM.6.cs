@@ -16,7 +16,7 @@ using System.Security.Permissions;
 
 namespace CommonFrontEnd.ViewModel.Order
 {
-    partial class NormalOrderEntryVM : BaseViewModel
+    partial class OrderEntryVM : BaseViewModel
     {
         #region Function Control
 

@@ -20,7 +20,7 @@ using static CommonFrontEnd.Common.Enumerations;
 
 namespace CommonFrontEnd.ViewModel.Order
 {
-    internal partial class NormalOrderEntryVM : BaseViewModel
+    internal partial class OrderEntryVM : BaseViewModel
     {
         /// <summary>
         /// The incoming argument is overwritten with "SELL" or "BUY" from the current side, so the

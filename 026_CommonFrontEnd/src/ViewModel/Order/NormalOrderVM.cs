@@ -15,7 +15,7 @@ using OrderModes = CommonFrontEnd.Common.Enumerations.Order.Modes;
 
 namespace CommonFrontEnd.ViewModel.Order
 {
-    partial class NormalOrderVM : BaseViewModel
+    partial class OrderEntryVM : BaseViewModel
     {
         /// <summary>
         /// Orderplacement Method,validates the values and place orders

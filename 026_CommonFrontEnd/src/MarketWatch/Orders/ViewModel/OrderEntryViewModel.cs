@@ -1,3 +1,4 @@
+using MarketWatch;
 using System;
 using System.Linq;
 using System.Windows;
@@ -13,11 +14,11 @@ using CommonFrontEnd.SharedMemories;
 using CommonFrontEnd.View.Alerts;
 using CommonFrontEnd.ViewModel;
 
-namespace MarketWatch.Orders.ViewModel
+namespace CommonFrontEnd.ViewModel.Order
 {
     // The login session (MarketWatch.Shared.SessionData) read under another name.
     using UtilityHelper = MarketWatch.Shared.SessionData;
-    partial class OrderEntryViewModel : BaseViewModel
+    partial class OrderEntryVM : BaseViewModel
     {        
         #region "Local Functions"
 

@@ -1,3 +1,6 @@
+using MarketWatch;
+using MarketWatch.ViewModel;
+using MarketWatch.ViewModel.Order;
 #region NameSpaces
 using System;
 using CommonFrontEnd.Common;
@@ -14,9 +17,9 @@ using ScripSegment = CommonFrontEnd.Common.Enumerations.Order.ScripSegment;
 using ClientTypes = CommonFrontEnd.Common.Enumerations.Order.ClientTypes;
 #endregion
 
-namespace MarketWatch.ViewModel.Order
+namespace CommonFrontEnd.ViewModel.Order
 {
-    partial class StopLossOrderViewModel : BaseViewModel
+    partial class OrderEntryVM : BaseViewModel
     {
         #region Methods
         /// <summary>

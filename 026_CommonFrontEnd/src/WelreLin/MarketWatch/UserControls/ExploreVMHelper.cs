@@ -6,12 +6,12 @@ using System.Collections.Generic;
 using System.ComponentModel;
 using System.Linq;
 
-namespace WelreLin.MarketWatch.UserControls
+namespace CommonFrontEnd.ViewModel.Order
 {
     // The login session (MarketWatch.Shared.SessionData) read under another name.
     using InitialDataManager = global::MarketWatch.Shared.SessionData;
     using Constants = CommonFrontEnd.Constants;
-    partial class ExploreVMHelper : CommonFrontEnd.ViewModel.BaseViewModel
+    partial class OrderEntryVM : CommonFrontEnd.ViewModel.BaseViewModel
     {
         public void SetSelectedScripCode(long selScripCode)
         {

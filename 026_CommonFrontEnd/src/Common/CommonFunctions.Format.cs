@@ -31,6 +31,8 @@ namespace CommonFrontEnd.Common
             return quantity == 0 ? ZERO() : DisplayInDecimalFormat(value / quantity, precision);
         }
 
+        public static string DisplayInDecimalFormatTouch<T>(T rate, int precision) => DisplayInDecimalFormatTouch(Convert.ToDecimal(rate), precision);
+
         public static string DisplayInDecimalFormatTouch(decimal rate, int precision)
         {
             return DisplayInDecimalFormat((double)rate, precision);

@@ -315,7 +315,7 @@ namespace CommonFrontEnd.Common
         }
 
         /// <summary>The order window's title with the trader's limit of the segment used and set.</summary>
-        public static string GetTraderLimit(int segment, Limits limits, string title, string header, bool showLimit)
+        public static string GetTraderLimit(int segment, Limits limits, string title, string header, bool showLimit = true)
         {
             return showLimit && limits != null ? title + " " + LimitText(limits) : title;
         }

@@ -156,9 +156,11 @@ namespace CommonFrontEnd.Common
             }
             public static class ShareMemory
             {
-                public enum PriceCondition
+                /// <summary>The price conditions of an instruction the order screens test for.</summary>
+                public static class PriceCondition
                 {
-                    LTP
+                    /// <summary>Priced against the last traded price (the market).</summary>
+                    public const CommonFrontEnd.Model.Institution.PriceConditionType LTP = CommonFrontEnd.Model.Institution.PriceConditionType.LTM;
                 }
             }
             public enum IndustrySegment

@@ -49,7 +49,9 @@ namespace 슥
     /// </summary>
     public enum FoConstants
     {
+        [System.ComponentModel.Description("CE")]
         OPTION_TYPE_CALL,
+        [System.ComponentModel.Description("PE")]
         OPTION_TYPE_PUT,
         FUTIDX,
         FUTSTK,

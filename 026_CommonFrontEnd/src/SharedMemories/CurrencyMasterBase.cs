@@ -5,7 +5,7 @@ namespace CommonFrontEnd.SharedMemories
     /// Currency derivative record. It is laid out like DerivativeMasterBase but is a separate type,
     /// with no shared base or conversion.
     /// </summary>
-    public class CurrencyMasterBase
+    public partial class CurrencyMasterBase
     {
         #region Fields
 

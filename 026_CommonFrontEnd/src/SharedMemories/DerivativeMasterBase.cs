@@ -6,7 +6,7 @@ namespace CommonFrontEnd.SharedMemories
     /// Equity derivative record. DerivativeMaster hides several of its members, so which copy gets
     /// read depends on the static type of the reference.
     /// </summary>
-    public class DerivativeMasterBase
+    public partial class DerivativeMasterBase
     {
         #region Fields
 

@@ -3,7 +3,7 @@ namespace CommonFrontEnd.SharedMemories
     /// <summary>
     /// All prices and quantities are long, except the numerator and denominator, which are decimal.
     /// </summary>
-    public class MCXMaster
+    public partial class MCXMaster
     {
         private long _mcID;
         private long _mcSequenceId;

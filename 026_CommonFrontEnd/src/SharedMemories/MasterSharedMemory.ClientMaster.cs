@@ -37,6 +37,16 @@ namespace CommonFrontEnd.SharedMemories
             public string Mappedtraders { get; set; }
 
             public bool CircuitStatus { get; set; }
+
+            /// <summary>Whether the client is blocked from placing orders.</summary>
+            public bool IsBlocked { get; set; }
+
+            // The client's codes under the names the order screens read them.
+            public string FullLoginId => ShortClientId;
+
+            public string ClientID => ShortClientId;
+
+            public string SBOClientCode => CompleteClientId;
         }
     }
 }

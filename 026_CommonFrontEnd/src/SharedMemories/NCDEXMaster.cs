@@ -4,7 +4,7 @@ namespace CommonFrontEnd.SharedMemories
     /// The token is held both as a number and as text in NCDTokenString; setting one does not
     /// update the other.
     /// </summary>
-    public class NCDEXMaster
+    public partial class NCDEXMaster
     {
         private long _ncdID;
         private long _ncdToken;

@@ -5,7 +5,7 @@ namespace CommonFrontEnd.SharedMemories
     /// Equity record for a second exchange. It has no base class and shares no storage with
     /// ScripMasterBase.
     /// </summary>
-    public class NseEquityBase
+    public partial class NseEquityBase
     {
 
         /// <summary>

@@ -7,7 +7,7 @@ namespace CommonFrontEnd.SharedMemories
     /// property, and nothing validates or links one field to another. Any numeric field that is
     /// never set keeps its initializer value.
     /// </summary>
-    public class ScripMasterBase
+    public partial class ScripMasterBase
     {
         #region Fields
 

@@ -6,7 +6,7 @@ namespace CommonFrontEnd.SharedMemories
     /// Commodity outright or option contract record. All numeric fields start at 0 and all strings
     /// start as null.
     /// </summary>
-    public class ZALVITROCommodityMasterBaseCO : ZALVITROCommodityMasterBase
+    public partial class ZALVITROCommodityMasterBaseCO : ZALVITROCommodityMasterBase
     {
         #region Fields
 

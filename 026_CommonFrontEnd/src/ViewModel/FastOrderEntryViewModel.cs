@@ -19,10 +19,11 @@ using CommonFrontEnd.View.Order;
 
 namespace CommonFrontEnd.ViewModel
 {
+    using Order = CommonFrontEnd.Common.Enumerations.Order;
     // The login session (MarketWatch.Shared.SessionData) read under another name.
     using NormalOEVM = MarketWatch.Shared.SessionData;
     using Limit = CommonFrontEnd.SharedMemories.Limit;
-    class FastOrderEntryViewModel : BaseViewModel
+    partial class FastOrderEntryViewModel : BaseViewModel
     {
         private static FastOrderEntryViewModel _fastOrderEntryViewModel;
         private static Segment _scripSegment;

@@ -25,6 +25,7 @@ using static CommonFrontEnd.Common.Enumerations.Order;
 using static System.Windows.Application;
 // The order entry view model, read under the name of its normal window.
 using NormalOrderEntryVM = CommonFrontEnd.ViewModel.Order.OrderEntryVM;
+using FastOrderEntryWindowVM = CommonFrontEnd.ViewModel.FastOrderEntryViewModel;
 
 
 namespace CommonFrontEnd.ViewModel

@@ -209,7 +209,7 @@ namespace CommonFrontEnd.ViewModel.Order
 
             if (ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Derivative.ToString() || ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Currency.ToString() || ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Commodity.ToString())
             {
-                슥(scripCode.ToString(), CommonFrontEnd.Global.UtilityOrderDetails.GETInstance.CurrentOrderEntry.ToString());
+                슥(scripCode, CommonFrontEnd.Global.UtilityOrderDetails.GETInstance.CurrentOrderEntry.ToString());
             }
 
             // The quantity is the absolute net position, so a short position of -150 fills 150.
@@ -318,7 +318,7 @@ namespace CommonFrontEnd.ViewModel.Order
 
             if (ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Derivative.ToString() || ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Currency.ToString() || ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Commodity.ToString())
             {
-                슥(scripCode.ToString(), CommonFrontEnd.Global.UtilityOrderDetails.GETInstance.CurrentOrderEntry.ToString());
+                슥(scripCode, CommonFrontEnd.Global.UtilityOrderDetails.GETInstance.CurrentOrderEntry.ToString());
             }
 
             if (position.NetQty < 0)

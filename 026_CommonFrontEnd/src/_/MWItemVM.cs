@@ -13,6 +13,7 @@ using CommonFrontEnd.View.Order;
 using CommonFrontEnd.View;
 using CommonFrontEnd.Global;
 using Common = CommonFrontEnd.Common;
+using FastOrderEntryVM = CommonFrontEnd.ViewModel.FastOrderEntryViewModel;
 
 namespace CommonFrontEnd.ViewModel.Order
 {

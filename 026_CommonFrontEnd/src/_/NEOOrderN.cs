@@ -14,6 +14,7 @@ using Validations = CommonFrontEnd.Common.Validations;
 
 namespace CommonFrontEnd.ViewModel.Order
 {
+    using StringConstants = CommonFrontEnd.Common.StringConstants;
     internal partial class OrderEntryVM : BaseViewModel
         {
         /// <summary>

@@ -1,4 +1,5 @@
 using 슥;
+using FastOrderEntryVM = CommonFrontEnd.ViewModel.FastOrderEntryViewModel;
 namespace CommonFrontEnd.ViewModel.Order
 {
     using CommonFrontEnd.Common;

@@ -385,9 +385,9 @@ namespace CommonFrontEnd.ViewModel.Order
         {
             // The shared instance's refresh runs before the selection check, so it happens on
             // every call, whether or not the scrip is the one shown.
-            if (싔.싹쌠 != null)
+            if (FastOrderEntryViewModel.objFOE != null)
             {
-                싔.GetInstance.싁();
+                FastOrderEntryViewModel.GetInstance.PopulateFOENetPosition();
             }
             if (ScripSelectedCode == scripCode || ScripCodeSelected == scripCode)
             {

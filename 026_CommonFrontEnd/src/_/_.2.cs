@@ -705,9 +705,9 @@ namespace CommonFrontEnd.ViewModel.Order
             // it.
             CommonFrontEnd.Global.UtilityOrderDetails.GETInstance.DefaultOrderEntry = CommonFrontEnd.Common.Enumerations.OrderEntryWindow.Fast.ToString();
             CommonFrontEnd.Global.UtilityOrderDetails.GETInstance.CurrentOrderEntry = CommonFrontEnd.Global.UtilityOrderDetails.GETInstance.DefaultOrderEntry;
-            if (싔.GetInstance.쌑싘 == CommonFrontEnd.Common.Enumerations.Order.BuySellFlag.B.ToString())
+            if (FastOrderEntryViewModel.GetInstance._buySellFlag == CommonFrontEnd.Common.Enumerations.Order.BuySellFlag.B.ToString())
                 CommonFrontEnd.ViewModel.MainWindowVM.GetInstance.OrderEntryBuyWindow_Click(CommonFrontEnd.Common.Enumerations.Order.BuySellTxt.Buy.ToString());
-            else if (싔.GetInstance.쌑싘 == CommonFrontEnd.Common.Enumerations.Order.BuySellFlag.S.ToString())
+            else if (FastOrderEntryViewModel.GetInstance._buySellFlag == CommonFrontEnd.Common.Enumerations.Order.BuySellFlag.S.ToString())
                 CommonFrontEnd.ViewModel.MainWindowVM.OrderEntrySellWindow_Click(CommonFrontEnd.Common.Enumerations.Order.BuySellTxt.Sell.ToString());
 
             슶((object)null);
@@ -777,13 +777,13 @@ namespace CommonFrontEnd.ViewModel.Order
 
                 // The busy flag of the slicing view model decides below whether the scrip details
                 // are pushed into it.
-                IsBusyLoading = ((CommonFrontEnd.ViewModel.Order.OrderSlicingViewModel)orderSlicingWindow.슶쌡.DataContext).IsBusyLoading;
+                IsBusyLoading = ((CommonFrontEnd.ViewModel.Order.OrderSlicingViewModel)orderSlicingWindow.cmbScrip.DataContext).IsBusyLoading;
 
                 // Scrip details are only handed over when a symbol is selected and the busy flag
                 // is set. Otherwise the window is shown with its own state untouched.
                 if (!string.IsNullOrWhiteSpace(ScripSymSelected) & IsBusyLoading)
                 {
-                    var symbol = ((CommonFrontEnd.ViewModel.Order.OrderSlicingViewModel)orderSlicingWindow.슶쌎.DataContext).ScripCodeId;
+                    var symbol = ((CommonFrontEnd.ViewModel.Order.OrderSlicingViewModel)orderSlicingWindow.cmbScrip.DataContext).ScripCodeId;
 
                     // The scrip counts as unchanged when the window's current code equals either
                     // the selected symbol or the selected numeric code as text. Any other
@@ -806,31 +806,31 @@ namespace CommonFrontEnd.ViewModel.Order
                     if (싱.GETInstance.IsBowAllowed && chkBOWOrder == true
                             && ScripSelectedSegment.ToUpper() == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Equity.ToString().ToUpper())
                     {
-                        ((CommonFrontEnd.ViewModel.Order.OrderSlicingViewModel)orderSlicingWindow.슶쌎.DataContext).SelectedSegment = CommonFrontEnd.Common.Enumerations.SegmentId.BOWBSE.ToString();
+                        ((CommonFrontEnd.ViewModel.Order.OrderSlicingViewModel)orderSlicingWindow.cmbScrip.DataContext).SelectedSegment = CommonFrontEnd.Common.Enumerations.SegmentId.BOWBSE.ToString();
                     }
                     else if (chkBOWOrder == false && ScripSelectedSegment.ToUpper() == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Equity.ToString().ToUpper())
                     {
-                        ((CommonFrontEnd.ViewModel.Order.OrderSlicingViewModel)orderSlicingWindow.슶쌎.DataContext).SelectedSegment = CommonFrontEnd.Common.Enumerations.SegmentId.ZALVITRO.ToString();
+                        ((CommonFrontEnd.ViewModel.Order.OrderSlicingViewModel)orderSlicingWindow.cmbScrip.DataContext).SelectedSegment = CommonFrontEnd.Common.Enumerations.SegmentId.ZALVITRO.ToString();
                     }
                     else if (싱.GETInstance.IsBowAllowed == true
                               && ScripSelectedSegment.ToUpper() == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.NEquity.ToString().ToUpper())
                     {
-                        ((CommonFrontEnd.ViewModel.Order.OrderSlicingViewModel)orderSlicingWindow.슶쌎.DataContext).SelectedSegment = CommonFrontEnd.Common.Enumerations.SegmentId.BOWNSE.ToString();
+                        ((CommonFrontEnd.ViewModel.Order.OrderSlicingViewModel)orderSlicingWindow.cmbScrip.DataContext).SelectedSegment = CommonFrontEnd.Common.Enumerations.SegmentId.BOWNSE.ToString();
                     }
-                    ((CommonFrontEnd.ViewModel.Order.OrderSlicingViewModel)orderSlicingWindow.슶쌎.DataContext).isNOEScreen = true;
-                    ((CommonFrontEnd.ViewModel.Order.OrderSlicingViewModel)orderSlicingWindow.슶쌎.DataContext).IsInstituteInstruction = false;
-                    ((CommonFrontEnd.ViewModel.Order.OrderSlicingViewModel)orderSlicingWindow.슶쌎.DataContext).IsInitialLoad = false;
-                    ((CommonFrontEnd.ViewModel.Order.OrderSlicingViewModel)orderSlicingWindow.슶쌎.DataContext).ActualScripCodeId = string.Empty;
-                    ((CommonFrontEnd.ViewModel.Order.OrderSlicingViewModel)orderSlicingWindow.슶쌎.DataContext).ScripCodeId = ScripSymSelected;
+                    ((CommonFrontEnd.ViewModel.Order.OrderSlicingViewModel)orderSlicingWindow.cmbScrip.DataContext).isNOEScreen = true;
+                    ((CommonFrontEnd.ViewModel.Order.OrderSlicingViewModel)orderSlicingWindow.cmbScrip.DataContext).IsInstituteInstruction = false;
+                    ((CommonFrontEnd.ViewModel.Order.OrderSlicingViewModel)orderSlicingWindow.cmbScrip.DataContext).IsInitialLoad = false;
+                    ((CommonFrontEnd.ViewModel.Order.OrderSlicingViewModel)orderSlicingWindow.cmbScrip.DataContext).ActualScripCodeId = string.Empty;
+                    ((CommonFrontEnd.ViewModel.Order.OrderSlicingViewModel)orderSlicingWindow.cmbScrip.DataContext).ScripCodeId = ScripSymSelected;
                     // The side follows the sell check box. Anything other than sell is sent as
                     // buy.
                     if (SellChecked)
                     {
-                        ((CommonFrontEnd.ViewModel.Order.OrderSlicingViewModel)orderSlicingWindow.슶쌎.DataContext).SelectedBuySellFlag = CommonFrontEnd.Common.Enumerations.Order.BuySellFlag.S;
+                        ((CommonFrontEnd.ViewModel.Order.OrderSlicingViewModel)orderSlicingWindow.cmbScrip.DataContext).SelectedBuySellFlag = CommonFrontEnd.Common.Enumerations.Order.BuySellFlag.S;
                     }
                     else
                     {
-                        ((CommonFrontEnd.ViewModel.Order.OrderSlicingViewModel)orderSlicingWindow.슶쌎.DataContext).SelectedBuySellFlag = CommonFrontEnd.Common.Enumerations.Order.BuySellFlag.B;
+                        ((CommonFrontEnd.ViewModel.Order.OrderSlicingViewModel)orderSlicingWindow.cmbScrip.DataContext).SelectedBuySellFlag = CommonFrontEnd.Common.Enumerations.Order.BuySellFlag.B;
                     }
                 }
 
@@ -967,7 +967,7 @@ namespace CommonFrontEnd.ViewModel.Order
                 }
                 // 실 runs on every set, whether the value changed or not. The login message is
                 // written after it, so it is the last ErrorMsg this setter writes.
-                실();
+                PopulateClientIdforBOWchk();
                 if (boolBowNotLogin_PR177)
                 {
                     ErrorMsg = CommonFrontEnd.Common.LogMessages.BOW_OTP_NOT_VALIDTED_CONTENT;

@@ -177,7 +177,7 @@ namespace CommonFrontEnd.ViewModel.Order
 		/// Applies the configured default-focus field to the control set of the current segment; a
 		/// non-null parameter makes this a no-op.
 		/// </summary>
-		public void 슻(object parameter)
+		public void 슻(object parameter = null)
 		{
 			if (parameter != null)
 			{

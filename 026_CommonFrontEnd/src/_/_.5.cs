@@ -9,6 +9,7 @@ using Order = CommonFrontEnd.Common.Enumerations.Order;
 
 namespace CommonFrontEnd.ViewModel.Order
 {
+    using Order = CommonFrontEnd.Common.Enumerations.Order;
     internal partial class OrderEntryVM : CommonFrontEnd.ViewModel.BaseViewModel
     {
         /// <summary>

@@ -341,7 +341,7 @@ namespace CommonFrontEnd.ViewModel.Order
                             // than ScripId and ContractTokenNum.
                             foreach (var drBase in MasterSharedMemory.objMasterCommodityDictBaseZALVITRO.Values.Cast<ZALVITROCommodityMasterBaseCO>().Where
                             (a => a.BestHub == Selected_ExchangeSegment.MT.ToString() &&
-                               a.InstrumentType == CompConstants.FUTCOM).Select(b => b))
+                               a.InstrumentType == CompConstants.FUTCOM.EnrichToString()).Select(b => b))
                             {
 
                                 if (SelectedSeriesType == Resources._MarketStrResViewMarketAll && drBase.ComplexInstrumentType == iInst)
@@ -360,7 +360,7 @@ namespace CommonFrontEnd.ViewModel.Order
                         {
                             foreach (var drBase in MasterSharedMemory.objMasterCommodityDictBaseZALVITRO.Values.Cast<ZALVITROCommodityMasterBaseCO>().Where
                                 (a => a.BestHub ==  Selected_ExchangeSegment.MT.ToString() &&
-                                    a.InstrumentType == CompConstants.OPTFUT).Select(b => b))
+                                    a.InstrumentType == CompConstants.OPTFUT.EnrichToString()).Select(b => b))
                             {
 
                                 if (SelectedSeriesType == Resources._MarketStrResViewMarketAll && drBase.ComplexInstrumentType == iInst)
@@ -411,25 +411,25 @@ namespace CommonFrontEnd.ViewModel.Order
 
         private void 싃(object A_0) => this.신(A_0);
 
-        private void 싯(object A_0) => this.싿();
+        private void 싯(object A_0) => MainWindowVM.GetInstance.OpenScripHelpInfoWindow(null);
 
-        private void 싗(object A_0) => this.싰(A_0);
+        private void 싗(object A_0) => this.BuySellBrdcast(A_0);
 
-        private void 싮(object A_0) => this.싘();
+        private void 싮(object A_0) => this.LimitSubmitButton_Click();
 
-        private void 쌛(object A_0) => this.싈();
+        private void 쌛(object A_0) => this.SLOCOChecked();
 
-        private void 싂(object A_0) => this.싣();
+        private void 싂(object A_0) => this.OCOLimitSubmitButton_Click();
 
-        private void 쌒(object A_0) => this.식();
+        private void 쌒(object A_0) => this.SLLimitSubmitButton_Click();
 
-        private void 식(object A_0) => this.쌒();
+        private void 식(object A_0) => this.SLMarketSubmitButton_Click();
 
         private void 싣(object A_0) => this.쌢();
 
-        private void 싈(object A_0) => this.쌁();
+        private void 싈(object A_0) => this.MarketSubmitButton_Click();
 
-        private void 실(object A_0) => this.싊();
+        private void 실(object A_0) => this.BlockDealSubmitButton_Click();
 
         private void 싩(object A_0) => this.싁(A_0);
 
@@ -444,39 +444,39 @@ namespace CommonFrontEnd.ViewModel.Order
             this.싉();
         }
 
-        private void 쌁(object A_0) => this.슱(A_0);
+        private void 쌁(object A_0) => this.UpdateScripDetails(ScripSelectedCode);
 
-        private void 싊(object A_0) => this.슴(A_0);
+        private void 싊(object A_0) => this.LostFocusClientID();
 
-        private void 심(object A_0) => this.싎(A_0);
+        private void 심(object A_0) => this.LostFocusClientID();
 
-        private void 싽(object A_0) => this.싎(A_0);
+        private void 싽(object A_0) => this.OnChangeofClientType();
 
-        private void 슮(object A_0) => this.쌜(A_0);
+        private void 슮(object A_0) => this.PopulatingShortClientID_SegmentWise(A_0);
 
-        private void 쌕(object A_0) => this.쌜(A_0);
+        private void 쌕(object A_0) => this.PopulatingShortClientID_SegmentWise(A_0);
 
-        private void 슨(object A_0) => this.쌜(A_0);
+        private void 슨(object A_0) => this.PopulatingShortClientID_SegmentWise(A_0);
 
-        private void 쌃(object A_0) => this.쌜(A_0);
+        private void 쌃(object A_0) => this.PopulatingShortClientID_SegmentWise(A_0);
 
-        private void 쌆(object A_0) => this.쌜(A_0);
+        private void 쌆(object A_0) => this.PopulatingShortClientID_SegmentWise(A_0);
 
-        private void 싏(object A_0) => this.쌜(A_0);
+        private void 싏(object A_0) => this.PopulatingShortClientID_SegmentWise(A_0);
 
-        private void 싙(object A_0) => this.쌜(A_0);
+        private void 싙(object A_0) => this.PopulatingShortClientID_SegmentWise(A_0);
 
         private void 쌞(object A_0) => this.쌋();
 
-        private void 싆(object A_0) => this.싡(A_0);
+        private void 싆(object A_0) => this.UpdateAllTabIndex(A_0);
 
-        private void 싪(object A_0) => this.싧();
+        private void 싪(object A_0) => this.searchButtonClick_execute();
 
-        private void 쌗(object A_0) => this.싿(A_0);
+        private void 쌗(object A_0) => MainWindowVM.GetInstance.MenuOptionChainClick(A_0);
 
-        private void 싇(object A_0) => this.쌚(A_0);
+        private void 싇(object A_0) => MainWindowVM.GetInstance.OrderSlicing();
 
-        private void 슳(object A_0) => this.슭(A_0);
+        private void 슳(object A_0) => this.슭(Convert.ToString(A_0));
 
         private void 싕(object A_0) => this.싟(A_0);
 

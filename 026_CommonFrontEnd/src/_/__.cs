@@ -11,6 +11,7 @@ using System.Windows.Controls;
 
 namespace CommonFrontEnd.ViewModel.Order
 {
+    using Order = CommonFrontEnd.Common.Enumerations.Order;
     internal partial class OrderEntryVM : CommonFrontEnd.ViewModel.BaseViewModel
     {
         /// <summary>

@@ -344,7 +344,7 @@ namespace CommonFrontEnd.ViewModel.Order
                                 // Null rows and rows with no option type are excluded inside
                                 // Where. OrderBy runs before Where, though, so a null row would
                                 // still be read for its StrikePrice during sorting.
-                                foreach (var line in MasterSharedMemory.objMasterCommodityDictBaseZALVITRO.Values.Cast<CommonFrontEnd.SharedMemories.ZALVITROCommodityMasterBaseCO>().OrderBy(i => i.StrikePrice).Where(i=> i !=null && !String.IsNullOrEmpty(i.OptionType) && i.OptionType == Option_value && i.UnderlyingAsset == underAsset && i.ExpiryDate == expDate).Select(i=>i))
+                                foreach (var line in MasterSharedMemory.objMasterCommodityDictBaseZALVITRO.Values.Cast<CommonFrontEnd.SharedMemories.ZALVITROCommodityMasterBaseCO>().OrderBy(i => i.StrikePrice).Where(i=> i !=null && !String.IsNullOrEmpty(i.OptionType) && i.OptionType == Option_value && i.UnderlyingAsset == underAsset && i.Expiry == expDate).Select(i=>i))
                                 {
                                     if (SelectedSeriesType == b.wn.쌢싓() && line.ComplexInstrumentType == yLineCount)
                                         continue; 

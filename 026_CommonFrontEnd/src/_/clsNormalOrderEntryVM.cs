@@ -67,7 +67,7 @@ namespace CommonFrontEnd.ViewModel.Order
 
                 // The client type is resolved from the segment and the short client text.
                 // Everything below, including the client ID and participant code, depends on it.
-                string clientType = this.신(scripSegment, ShortClientSelectedText);
+                string clientType = this.GetClientType1(scripSegment, ShortClientSelectedText);
 
                 // Client types other than CLIENT, INST, SPLCLI and OWN leave the client ID empty,
                 // and ValidateClientID1 then deals with it.
@@ -414,7 +414,7 @@ namespace CommonFrontEnd.ViewModel.Order
 
                 // This call can still veto the send after every confirmation. A false result
                 // returns with no message.
-                bool blSend = this.신(orderModel);
+                bool blSend = this.IsAuctionNormalOrder(orderModel);
                 if (blSend)
                 {
                     OrderRequestProcessor orderRequestProcessor = new OrderRequestProcessor(new AddOrder());

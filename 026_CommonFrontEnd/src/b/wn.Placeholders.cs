@@ -1142,5 +1142,10 @@ namespace b
         public static string 쌢쌞() => "wn쌢쌞";
         public static string 쌢쌣() => "wn쌢쌣";
         public static string 쌣() => "wn쌣";
+        public static string 슦쌜() => "wn슦쌜";
+        public static string 슻싃() => "wn슻싃";
+        public static string 싊쌑() => "wn싊쌑";
+        public static string 쌉싃() => "wn쌉싃";
+        public static string 쌢쌪() => "wn쌢쌪";
     }
 }

@@ -5,9 +5,9 @@ using CommonFrontEnd.Model.Profiling;
 using CommonFrontEnd.SharedMemories;
 using static CommonFrontEnd.SharedMemories.MasterSharedMemory;
 
-namespace MarketWatch.ViewModel
+namespace CommonFrontEnd.ViewModel.Order
 {
-    internal partial class MarketWatchViewModel : CommonFrontEnd.ViewModel.BaseViewModel
+    internal partial class OrderEntryVM : CommonFrontEnd.ViewModel.BaseViewModel
     {
         /// <summary>
         /// A client matches when the selected text equals either its short ID or its complete ID,

@@ -32,5 +32,18 @@ namespace CommonFrontEnd.Model.Profiling
         public string Flag { get; set; }
 
         public string ClientID { get; set; }
+
+        public string ClientId => ClientID;
+
+        public string CompleteClientID => CompleteClientId;
+
+        public string StatusCode => Status;
+
+        public bool IsBlocked { get; set; }
+
+        public bool IsODINCertified { get; set; }
+
+        /// <summary>The client's BOW flag.</summary>
+        public string BOW { get; set; }
     }
 }

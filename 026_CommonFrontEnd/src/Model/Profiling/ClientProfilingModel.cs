@@ -32,5 +32,18 @@ namespace CommonFrontEnd.Model.Profiling
         public string CPCodeCommodity { get; set; }
 
         public string CPCodeEGR { get; set; }
+
+        /// <summary>The id the client is typed under on the order screens.</summary>
+        public string FullLoginId => ShortClientId;
+
+        public string ClientCode => ShortClientId;
+
+        public string ClientId => ShortClientId;
+
+        /// <summary>The client's status code, 1 when active; a status that is no number counts as active.</summary>
+        public int Status => int.TryParse(ClientStatus, out int status) ? status : 1;
+
+        /// <summary>The key the client list is offered in.</summary>
+        public string BOpenLongmaxqty => ShortClientId;
     }
 }

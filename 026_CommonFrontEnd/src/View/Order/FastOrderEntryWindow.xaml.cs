@@ -6,6 +6,7 @@ using System.Windows.Controls;
 using CommonFrontEnd.Common;
 using CommonFrontEnd.ViewModel;
 using System.Security.Policy;
+using FastOrderEntryVM = CommonFrontEnd.ViewModel.FastOrderEntryViewModel;
 
 namespace CommonFrontEnd.View.Order
 {

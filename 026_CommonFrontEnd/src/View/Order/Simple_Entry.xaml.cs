@@ -111,7 +111,7 @@ namespace CommonFrontEnd.View.Order
 
         private void Window_SourceInitialized(object sender, EventArgs e)
         {
-            WindowExtensions.슥(this);
+            WindowExtensions.HideMinimizeAndMaximizeButtons(this);
         }
     }
 }

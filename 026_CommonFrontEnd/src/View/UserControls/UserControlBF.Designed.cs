@@ -1,4 +1,5 @@
 namespace CommonFrontEnd.View.UserControls {
+    using Order = CommonFrontEnd.Common.Enumerations.Order;
     using System.Windows;
     using System.Windows.Controls;
     

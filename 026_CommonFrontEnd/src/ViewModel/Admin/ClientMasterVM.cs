@@ -17,6 +17,7 @@ using System.Windows.Controls;
 
 namespace CommonFrontEnd.ViewModel.Admin
 {
+    using Order = CommonFrontEnd.Common.Enumerations.Order;
     internal class ClientMasterVM : BaseViewModel
     {
         private string _sampleFilePath = CF.ClientMasterHeader;

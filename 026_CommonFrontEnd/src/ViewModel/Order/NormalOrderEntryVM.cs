@@ -17,6 +17,7 @@ using System.Windows.Input;
 using SubscribeList;
 using System.Threading;
 using static CommonFrontEnd.Common.Enumerations;
+using FastOrderEntryVM = CommonFrontEnd.ViewModel.FastOrderEntryViewModel;
 
 namespace CommonFrontEnd.ViewModel.Order
 {

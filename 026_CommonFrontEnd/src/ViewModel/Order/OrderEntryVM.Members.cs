@@ -106,7 +106,7 @@ namespace CommonFrontEnd.ViewModel.Order
         private bool m_IsBOWEnabled;
         private int m_SegmentQty;
         private bool mCircuitBreaker;
-        private NormalOrderEntry mWindow;
+        private static NormalOrderEntry mWindow;
         private long num;
         private int 싢싔;
         private string Message_Category;
@@ -130,7 +130,7 @@ namespace CommonFrontEnd.ViewModel.Order
         private bool 쌖싰;
         private string 쌖싴;
         private string 쌖싿;
-        private NormalOrderEntry 쌖쌄;
+        private static NormalOrderEntry 쌖쌄;
         private int 쌖쌋;
         private int 쌖쌒;
         private int 쌖쌚;

@@ -21,6 +21,7 @@ using System.Windows.Media;
 
 namespace CommonFrontEnd.ViewModel.Touchline
 {
+    using Order = CommonFrontEnd.Common.Enumerations.Order;
     public partial class MarketWatchVM : INotifyPropertyChanged
     {
         #region MarketWatchVM Functionalities

@@ -205,7 +205,7 @@ namespace CommonFrontEnd.ViewModel.Order
                     ScripNameSelected = strScripName;
 
                 // This runs after ScripSelectedCode is set, so it works from the code just chosen.
-                SetScripBasedOnSelectedCode((int)ScripSelectedCode);
+                SetScripBasedOnSelectedCode(ScripSelectedCode.ToString());
             }
 
             else

@@ -1,3 +1,4 @@
+using 슥;
 using System;
 using System.Collections.Generic;
 using System.Linq;
@@ -5,9 +6,9 @@ using System.Timers;
 using System.Windows;
 using System.Windows.Input;
 
-namespace 슥
+namespace CommonFrontEnd.ViewModel.Order
 {
-    internal partial class 쌊 : CommonFrontEnd.ViewModel.BaseViewModel
+    internal partial class OrderEntryVM : CommonFrontEnd.ViewModel.BaseViewModel
     {
         #region<<<Methods>>>
 
@@ -208,7 +209,7 @@ namespace 슥
 
             if (ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Derivative.ToString() || ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Currency.ToString() || ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Commodity.ToString())
             {
-                슥(scripCode.ToString(), CommonFrontEnd.Global.UtilityOrderDetails.GETInstance.CurrentOrderEntry.ToString());
+                슥(scripCode, CommonFrontEnd.Global.UtilityOrderDetails.GETInstance.CurrentOrderEntry.ToString());
             }
 
             // The quantity is the absolute net position, so a short position of -150 fills 150.
@@ -317,7 +318,7 @@ namespace 슥
 
             if (ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Derivative.ToString() || ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Currency.ToString() || ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Commodity.ToString())
             {
-                슥(scripCode.ToString(), CommonFrontEnd.Global.UtilityOrderDetails.GETInstance.CurrentOrderEntry.ToString());
+                슥(scripCode, CommonFrontEnd.Global.UtilityOrderDetails.GETInstance.CurrentOrderEntry.ToString());
             }
 
             if (position.NetQty < 0)

@@ -1,4 +1,6 @@
-namespace 슥
+using 슥;
+using FastOrderEntryVM = CommonFrontEnd.ViewModel.FastOrderEntryViewModel;
+namespace CommonFrontEnd.ViewModel.Order
 {
     using CommonFrontEnd.Common;
     using static CommonFrontEnd.Common.Enumerations;

@@ -1,4 +1,5 @@
-namespace 슥
+using 슥;
+namespace CommonFrontEnd.ViewModel.Order
 {
     using Properties = CommonFrontEnd.Properties;
     using System;
@@ -14,7 +15,7 @@ namespace 슥
     using CommonFrontEnd.ViewModel.Profiling;
     using Common = CommonFrontEnd.Common;
 
-    internal partial class 쌊 : BaseViewModel
+    internal partial class OrderEntryVM : BaseViewModel
     {
         private void OnClientSelectionChanged()
         {
@@ -384,9 +385,9 @@ namespace 슥
         {
             // The shared instance's refresh runs before the selection check, so it happens on
             // every call, whether or not the scrip is the one shown.
-            if (싔.싹쌠 != null)
+            if (FastOrderEntryViewModel.objFOE != null)
             {
-                싔.GetInstance.싁();
+                FastOrderEntryViewModel.GetInstance.PopulateFOENetPosition();
             }
             if (ScripSelectedCode == scripCode || ScripCodeSelected == scripCode)
             {

@@ -1,3 +1,4 @@
+using 슥;
 using System;
 using System.Linq;
 using System.Windows;
@@ -7,9 +8,9 @@ using CommonFrontEnd.Global;
 using CommonFrontEnd.View.Order;
 using CommonFrontEnd.ViewModel;
 
-namespace 슥
+namespace CommonFrontEnd.ViewModel.Order
 {
-	internal partial class 쌊 : BaseViewModel
+	internal partial class OrderEntryVM : BaseViewModel
 	{
 		/// <summary>
 		/// Switches the entry screen between sell and buy from a key parameter; either of two
@@ -176,7 +177,7 @@ namespace 슥
 		/// Applies the configured default-focus field to the control set of the current segment; a
 		/// non-null parameter makes this a no-op.
 		/// </summary>
-		public void 슻(object parameter)
+		public void 슻(object parameter = null)
 		{
 			if (parameter != null)
 			{

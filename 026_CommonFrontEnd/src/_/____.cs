@@ -1,12 +1,13 @@
+using 슥;
 using System;
 using System.Collections.ObjectModel;
 using System.Linq;
 using CommonFrontEnd.Common;
 using CommonFrontEnd.SharedMemories;
 
-namespace 슥
+namespace CommonFrontEnd.ViewModel.Order
 {
-    internal partial class 쌊 : CommonFrontEnd.ViewModel.BaseViewModel 
+    internal partial class OrderEntryVM : CommonFrontEnd.ViewModel.BaseViewModel 
     {
         /// <summary>
         /// Rebuilds StkPrcLst for the segment named by ex and the current instrument type,
@@ -343,7 +344,7 @@ namespace 슥
                                 // Null rows and rows with no option type are excluded inside
                                 // Where. OrderBy runs before Where, though, so a null row would
                                 // still be read for its StrikePrice during sorting.
-                                foreach (var line in MasterSharedMemory.objMasterCommodityDictBaseZALVITRO.Values.Cast<CommonFrontEnd.SharedMemories.ZALVITROCommodityMasterBaseCO>().OrderBy(i => i.StrikePrice).Where(i=> i !=null && !String.IsNullOrEmpty(i.OptionType) && i.OptionType == Option_value && i.UnderlyingAsset == underAsset && i.ExpiryDate == expDate).Select(i=>i))
+                                foreach (var line in MasterSharedMemory.objMasterCommodityDictBaseZALVITRO.Values.Cast<CommonFrontEnd.SharedMemories.ZALVITROCommodityMasterBaseCO>().OrderBy(i => i.StrikePrice).Where(i=> i !=null && !String.IsNullOrEmpty(i.OptionType) && i.OptionType == Option_value && i.UnderlyingAsset == underAsset && i.Expiry == expDate).Select(i=>i))
                                 {
                                     if (SelectedSeriesType == b.wn.쌢싓() && line.ComplexInstrumentType == yLineCount)
                                         continue; 

@@ -1,3 +1,4 @@
+using 슥;
 using System;
 using System.Linq;
 using System.Windows;
@@ -14,9 +15,9 @@ using Global = CommonFrontEnd.Global;
 
 
 
-namespace 슥
+namespace CommonFrontEnd.ViewModel.Order
 {
-    internal partial class 쌊 : BaseViewModel
+    internal partial class OrderEntryVM : BaseViewModel
     {
         #region PrivateMethods
         /// <summary>
@@ -66,7 +67,7 @@ namespace 슥
 
                 // The client type is resolved from the segment and the short client text.
                 // Everything below, including the client ID and participant code, depends on it.
-                string clientType = this.신(scripSegment, ShortClientSelectedText);
+                string clientType = this.GetClientType1(scripSegment, ShortClientSelectedText);
 
                 // Client types other than CLIENT, INST, SPLCLI and OWN leave the client ID empty,
                 // and ValidateClientID1 then deals with it.
@@ -413,7 +414,7 @@ namespace 슥
 
                 // This call can still veto the send after every confirmation. A false result
                 // returns with no message.
-                bool blSend = this.신(orderModel);
+                bool blSend = this.IsAuctionNormalOrder(orderModel);
                 if (blSend)
                 {
                     OrderRequestProcessor orderRequestProcessor = new OrderRequestProcessor(new AddOrder());

@@ -17,10 +17,11 @@ using System.Windows.Input;
 using SubscribeList;
 using System.Threading;
 using static CommonFrontEnd.Common.Enumerations;
+using FastOrderEntryVM = CommonFrontEnd.ViewModel.FastOrderEntryViewModel;
 
 namespace CommonFrontEnd.ViewModel.Order
 {
-    internal partial class NormalOrderEntryVM : BaseViewModel
+    internal partial class OrderEntryVM : BaseViewModel
     {
         /// <summary>
         /// The incoming argument is overwritten with "SELL" or "BUY" from the current side, so the

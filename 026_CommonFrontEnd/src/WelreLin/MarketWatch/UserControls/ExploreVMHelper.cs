@@ -6,12 +6,12 @@ using System.Collections.Generic;
 using System.ComponentModel;
 using System.Linq;
 
-namespace WelreLin.MarketWatch.UserControls
+namespace CommonFrontEnd.ViewModel.Order
 {
     // The login session (MarketWatch.Shared.SessionData) read under another name.
     using InitialDataManager = global::MarketWatch.Shared.SessionData;
     using Constants = CommonFrontEnd.Constants;
-    partial class ExploreVMHelper : CommonFrontEnd.ViewModel.BaseViewModel
+    partial class OrderEntryVM : CommonFrontEnd.ViewModel.BaseViewModel
     {
         public void SetSelectedScripCode(long selScripCode)
         {
@@ -205,7 +205,7 @@ namespace WelreLin.MarketWatch.UserControls
                     ScripNameSelected = strScripName;
 
                 // This runs after ScripSelectedCode is set, so it works from the code just chosen.
-                SetScripBasedOnSelectedCode((int)ScripSelectedCode);
+                SetScripBasedOnSelectedCode(ScripSelectedCode.ToString());
             }
 
             else

@@ -73,6 +73,7 @@ Partial Public Class frmLogin
         pnlButtons.BringToFront()
         TabControl1.SelectedTab = TabLogin
         Me.AcceptButton = btnLogin
+        InitializeSidePageControls()
     End Sub
 
     Private Sub txtPassword_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles txtPassword.TextChanged

@@ -524,7 +524,12 @@ Partial Public Class frmMDI
     Private objReConnectTimer As Object
     Private gblnIsLockForm As Boolean
     Private dtLastTime As Date = Now
-    Private glngLockTerminalTimeout As Long
+    ''' <summary>The idle time before the terminal locks and the one before the session logs out, in ms.</summary>
+    Private ReadOnly Property glngLockTerminalTimeout As Long
+        Get
+            Return glngLockInterval
+        End Get
+    End Property
     Private gblnIsOrderEntryOpen As Boolean
     Private gblnIsOrderConfirmOpen As Boolean
     Private gblnLockOverOrderEntry As Boolean
@@ -532,7 +537,11 @@ Partial Public Class frmMDI
     Private objLastTimeTimer As Object
     Private gfrmLoginInstance As frmLogin
     Private gblnIsLockRestoreNeeded As Boolean
-    Private glngAutoLogoutTimeout As Long
+    Private ReadOnly Property glngAutoLogoutTimeout As Long
+        Get
+            Return glngLogOutInterval
+        End Get
+    End Property
     Private objIntegratedSecurities As Object
     Private ListExercisePeriod As Object
     Private UnderlyingAndMaturityMonthDayReportWithER As Object
@@ -894,7 +903,7 @@ Partial Public Class frmMDI
     Private strDefaultTheme As String
     Private mbIsDownload As Boolean
     Friend htOpenForms As Hashtable
-    Private mbIsMktWatchClosedMsg As Boolean
+    Friend mbIsMktWatchClosedMsg As Boolean
     Private mbIsMktWatchSaved As Boolean
     Private arrIndexNames As String()
     Private arrIndexValues As String()

@@ -521,7 +521,7 @@ Partial Public Class frmMDI
     Private Sub EndQueueUpdate()
         ResumeLayout()
     End Sub
-    Private Sub ShowFloatingIndicesPnl(ByVal pblnShow As Boolean, ByVal pblnRefresh As Boolean)
+    Friend Sub ShowFloatingIndicesPnl(ByVal pblnShow As Boolean, ByVal pblnRefresh As Boolean)
         If pnlIndices IsNot Nothing Then pnlIndices.Visible = pblnShow
     End Sub
 #End Region
@@ -664,6 +664,127 @@ Partial Public Class frmMDI
     Private Function LoadSearchDb(ByVal plngUserId As Object, ByVal pstrBackOfficeId As String) As Boolean
         Return 큕.Globals.gblnZALROROEnabled
     End Function
+#End Region
+
+#Region "What the login calls on the main window"
+    ''' <summary>The machine the program runs on, as the login's device information gives it.</summary>
+    Friend ReadOnly Property _Manufacturer As String
+        Get
+            Return Environment.MachineName
+        End Get
+    End Property
+    Friend ReadOnly Property _Model As String
+        Get
+            Return If(Environment.Is64BitOperatingSystem, "x64", "x86")
+        End Get
+    End Property
+    Friend ReadOnly Property osName As String
+        Get
+            Return Environment.OSVersion.Platform.ToString()
+        End Get
+    End Property
+    Friend ReadOnly Property osVersion As String
+        Get
+            Return Environment.OSVersion.Version.ToString()
+        End Get
+    End Property
+    Friend ReadOnly Property sdkVer As String
+        Get
+            Return Environment.Version.ToString()
+        End Get
+    End Property
+    Friend ReadOnly Property macadd As String
+        Get
+            For Each objNic As Net.NetworkInformation.NetworkInterface In Net.NetworkInformation.NetworkInterface.GetAllNetworkInterfaces()
+                Dim lstrMac As String = objNic.GetPhysicalAddress().ToString()
+                If lstrMac.Length > 0 Then Return lstrMac
+            Next
+            Return String.Empty
+        End Get
+    End Property
+    Friend ReadOnly Property uuid As String
+        Get
+            Return Environment.MachineName & "-" & Environment.UserName
+        End Get
+    End Property
+    ''' <summary>The market watch tabs of the main window.</summary>
+    Friend ReadOnly Property tabMarketWatch As GUI.cmpTabControl
+        Get
+            Return TabMenu
+        End Get
+    End Property
+    ''' <summary>The main window's working area, hidden while the password is changed.</summary>
+    Friend ReadOnly Property pnlMainView As Control
+        Get
+            Return pnlMain
+        End Get
+    End Property
+    ''' <summary>The company name that the login reply gives, on the status bar.</summary>
+    Friend ReadOnly Property lblCompanyName As ToolStripStatusLabel
+        Get
+            If tsslUserInfo Is Nothing Then tsslUserInfo = New ToolStripStatusLabel()
+            Return tsslUserInfo
+        End Get
+    End Property
+    ''' <summary>The ribbon's quick access bar; the user's chosen items are not kept, so it adds none.</summary>
+    Friend ReadOnly Property mobjMenuManager As MenuManager
+        Get
+            Return New MenuManager()
+        End Get
+    End Property
+    Friend Class MenuManager
+        Public Sub AddtoQuickAcessandToolBarMenu(ByVal pstrUserId As String)
+        End Sub
+    End Class
+
+    Friend Sub ShowHideExchangeReportMenu()
+        If wpfMenu IsNot Nothing Then wpfMenu.ShowHideExchangeReportMenu(True, True, gblnIS_USE, gstrExchLimitMemType, gobjUtilityLoginDetails, gstrExchLimitTrdCd)
+    End Sub
+    Friend Sub ShowHideExchLimitMenu()
+        If wpfMenu IsNot Nothing Then wpfMenu.ShowHideExchLimitMenu(True, True, gblnIS_USE, gstrExchLimitMemType, gobjUtilityLoginDetails, gstrExchLimitTrdCd)
+    End Sub
+    Friend Sub ShowHideMTMBlockedUsers(ByVal pblnHasSubUsers As Boolean)
+        If wpfMenu IsNot Nothing Then wpfMenu.ShowHideMTMBlockedUsers(pblnHasSubUsers, gblnIS_USE, gstrExchLimitMemType, gobjUtilityLoginDetails, gstrExchLimitTrdCd)
+    End Sub
+    ''' <summary>Subscribes to (or drops) the concise indices of the index boxes.</summary>
+    Friend Sub SendOpenConsizeIndices(ByVal pblnClose As Boolean)
+        For Each lstrMessage As String In GetConcizeIndexMessageString(Not pblnClose)
+            If Not String.IsNullOrEmpty(lstrMessage) Then SendMessagesOverSocket(lstrMessage)
+        Next
+    End Sub
+    Private WithEvents objfrmLockTerminalTimer As Timer
+    ''' <summary>Starts the check, once a minute, of the idle time that locks the terminal.</summary>
+    Friend Sub SetLockTerminal()
+        If objfrmLockTerminalTimer Is Nothing Then
+            objfrmLockTerminalTimer = New Timer() With {.Interval = 60000}
+            AddHandler objfrmLockTerminalTimer.Tick, AddressOf objfrmLockTerminalTimer_Tick
+        End If
+        dtLastTime = Now
+        objfrmLockTerminalTimer.Start()
+    End Sub
+    Friend Sub OpenBroadcastMessage(ByVal e As KeyEventArgs)
+        OpenMessages()
+    End Sub
+    ''' <summary>
+    ''' Downloads the script master from the FTP server that the connection settings name, then
+    ''' reads the scripts, on a thread of its own; without an FTP server it only reads them.
+    ''' </summary>
+    Friend Sub startDownloadScriptMaster()
+        Dim objThread As New Threading.Thread(
+            Sub()
+                Try
+                    If Not String.IsNullOrEmpty(gstrFtpServer) Then
+                        gobjMstrsFTP = New Downloads.clsFTP(gstrFtpServer, gstrFtpPath, gstrFtpUserName, gstrFtpPassword, 0, gstrFtpMastersFileName, Application.StartupPath)
+                        gobjMstrsFTP.GetFTPFile()
+                    End If
+                Catch ex As Exception
+                    Logger.WriteLog("startDownloadScriptMaster : " & ex.Message)
+                End Try
+                Me.BeginInvoke(New MethodInvoker(AddressOf ConnectToSQLLiteMasters))
+            End Sub)
+        objThread.IsBackground = True
+        objThread.Start()
+    End Sub
 #End Region
 
 End Class

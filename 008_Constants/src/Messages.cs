@@ -11,6 +11,24 @@ namespace Constants
         public static String COULDNOT_SORT = "Could not sort: ";
         public static String NO_RECORDS_FOUND = "No records found.";
         public static String NO_SELECTED_ITEM_MODIFY = "Select an item to modify";
+        // The names under which the main window keeps its book windows, and its messages.
+        public const String frmOrderBook = "frmListOrders";
+        public const String frmTradeBook = "frmListTrades";
+        public const String frmNetPosition = "frmListNetPosition";
+        public const String frmMarketWatchNetPosition = "frmListNetPosition_TradeWise";
+        public const String frmCombined_MBP = "frmCombinedMBP";
+        public const String frmActivityLog = "frmListActivityLog";
+        public const String frmMarketByPrice = "frmMarketByPrice";
+        public const String frmOrderExecutionSummary = "frmOrderExecutionSummary";
+        public const String frmUserStocks = "frmUserStocks";
+        public const String MESSAGE_TRUE = "TRUE";
+        public const String SELECT_ITEM = "Select an item.";
+        public const String MSG_NOT_NEGOTIATING = "The order is not being negotiated.";
+        public const String MSG_INVALID_COL_HEADER = "The column header is not valid.";
+        public const String MSG_MODIFY_CANCEL_SENT = "The modification or cancellation has been sent.";
+        public const String LOG_LIST_FUNDS_ERROR = "Error listing funds: ";
+        public const String INVALID_LOCAL_REF_NO = "The local reference number is not valid.";
+        public const String FONT_READING_ERROR = "The font settings could not be read: ";
     }
 
     /// <summary>The request of the scrip master record.</summary>

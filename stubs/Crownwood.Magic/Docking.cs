@@ -51,11 +51,6 @@ namespace Crownwood.Magic.Docking
         public Color BackColor { get; set; }
         public Color ActiveTextColor { get; set; }
         public Color InactiveTextColor { get; set; }
-        /// <summary>Raised before the manager's own context menu shows; cancelling keeps it closed.</summary>
-        public event ContextHandler ContextMenu;
-        /// <summary>Raised before a content is hidden; cancelling keeps it shown.</summary>
-        public event ContentHidingHandler ContentHiding;
-
 
         /// <summary>Docks the content's control on the side its state names, at its display size.</summary>
         public WindowContent AddContentWithState(Content content, State state)
@@ -88,9 +83,6 @@ namespace Crownwood.Magic.Docking
         public void HideAllContents() { foreach (Content content in Contents) if (content.Control != null) content.Control.Visible = false; }
     }
 
-    public delegate void ContextHandler(Crownwood.Magic.Menus.PopupMenu popup, System.ComponentModel.CancelEventArgs e);
-    public delegate void ContentHidingHandler(Content c, System.ComponentModel.CancelEventArgs e);
-
     /// <summary>The strip on a side of the container from which auto-hidden contents slide in.</summary>
     public class AutoHidePanel
     {
@@ -113,14 +105,6 @@ namespace Crownwood.Magic.Docking
             if (mContent.Control != null) mContent.Control.Visible = true;
             manager.AddContentWithState(mContent, mState);
         }
-    }
-}
-
-namespace Crownwood.Magic.Menus
-{
-    /// <summary>The docking manager's context menu.</summary>
-    public class PopupMenu
-    {
     }
 }
 

@@ -1,0 +1,53 @@
+namespace Constants
+{
+    using System;
+
+    /// <summary>The texts of the main window's contract checks.</summary>
+    public class MessegeStrings
+    {
+        public const String InvalidToken = "The token is not valid.";
+        public const String InvalidContractToken = "The contract token is not valid.";
+    }
+
+    /// <summary>Separators and blanks of the main window's keys.</summary>
+    public class Controls
+    {
+        public const String strTILDA = "~";
+        public const String strBLANK = "";
+    }
+
+    /// <summary>Separators of scrip codes (token, exchange, market) and lists.</summary>
+    public class Delimiter
+    {
+        public const String SCRIPCODEDELIMSTR = "^";
+        public const String DELIMETER_HASH = "#";
+    }
+
+    /// <summary>Folders below the program's folder.</summary>
+    public class PathConstants
+    {
+        public const String USER_FILES_PATH = "\\UserFiles\\";
+        public const String CONFIG_PATH = "\\Config\\";
+    }
+
+    /// <summary>The names of a scrip's price fields.</summary>
+    public class ScriptConstants
+    {
+        public const String LTP_TEXT = "LTP";
+    }
+
+    /// <summary>The texts a blank field shows and the default volume of a currency derivative order (lots).</summary>
+    public class AppConstants
+    {
+        public const String DEFAULTTEXT = "";
+        public const String CDS_DEFAULT_VOLUME = "1";
+    }
+
+    /// <summary>The servlets of the login window's side requests.</summary>
+    public class RequestTypeKey
+    {
+        public const String GET_DATA_COMMON_CLASS = "/GetDataCommonClass";
+        public const String _2FA_Authentication = "/AuthenticationMode";
+        public const String CHANGE_CUSTOMER_ID = "/ChangeCustomerId";
+    }
+}

@@ -797,12 +797,12 @@ Partial Public Class frmMDI
     Private ForeColorBlue As Byte
     Private ForeColorRed As Byte
     Private TickerTabIndex As Object
-    Private picLoginProgress As Object
-    Private lblLoginStatus As Object
-    Private picClientsDownload As Object
-    Private lblClientsDownload As Object
-    Private pbMasterDownload As Control
-    Private lblMasterDownload As Object
+    Private picLoginProgress As New PictureBox() With {.Visible = False}
+    Private lblLoginStatus As New Label() With {.Visible = False}
+    Private picClientsDownload As New PictureBox() With {.Visible = False}
+    Private lblClientsDownload As New Label() With {.Visible = False}
+    Private pbMasterDownload As Control = New ProgressBar() With {.Visible = False, .Style = ProgressBarStyle.Marquee}
+    Private lblMasterDownload As New Label() With {.Visible = False}
     ''' <summary>The ribbon menu under the names the load and the menu set-up use.</summary>
     Private ReadOnly Property mainRibbon As WPFMyMenuUserControl.UserControl1
         Get

@@ -509,11 +509,26 @@ Partial Public Class frmMDI
     Private Sub UpdateStatusMessage()
         If tsslStatus IsNot Nothing Then tsslStatus.Text = String.Empty
     End Sub
+    ''' <summary>
+    ''' The messages of the session, oldest first: kind (MessageKindExchange or
+    ''' MessageKindOrderTrade), time and text; the message windows list them.
+    ''' </summary>
+    Friend Shared ReadOnly MessageLog As New List(Of String())
+    Friend Const MessageKindExchange As String = "Exchange"
+    Friend Const MessageKindOrderTrade As String = "OrderTrade"
+    ''' <summary>A broadcast or exchange message: kept, and shown on the market watch tab of the message board.</summary>
     Private Sub ShowBroadCastMsg(ByVal pstrMessage As String)
-        AddMessageToMessageBoard(pstrMessage)
+        LogMessage(MessageKindExchange, pstrMessage, rtbMarketWatch)
     End Sub
+    ''' <summary>An order or trade message: kept, and shown on the order status tab of the message board.</summary>
     Private Sub ShowOrderSentMsg(ByVal pstrMessage As String)
-        AddMessageToMessageBoard(pstrMessage)
+        LogMessage(MessageKindOrderTrade, pstrMessage, rtbOrderStatus)
+    End Sub
+    Private Sub LogMessage(ByVal pstrKind As String, ByVal pstrMessage As String, ByVal pobjBoard As RichTextBox)
+        SyncLock MessageLog
+            MessageLog.Add(New String() {pstrKind, Now.ToString("HH:mm:ss"), pstrMessage})
+        End SyncLock
+        If pobjBoard IsNot Nothing AndAlso Not pobjBoard.IsDisposed Then pobjBoard.AppendText(pstrMessage & Environment.NewLine)
     End Sub
     Private Sub BeginQueueUpdate()
         SuspendLayout()

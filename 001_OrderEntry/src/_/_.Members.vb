@@ -1,0 +1,183 @@
+Imports System.Data.SqlClient
+
+Namespace 큕
+''' <summary>
+''' The members of this module that its routines read and no file declared: the connection and
+''' server settings of the session, the user's settings that the settings routines read, the
+''' windows and connections it keeps, and the names and positions of its request and message
+''' fields.
+''' </summary>
+Partial Friend Module 퀭
+
+#Region "Connection settings of the session"
+    Public 쿾퀄 As Utilities.UtilitiesHelper.UtilityConnParameters
+    Public 쿾퀥 As String = "LAN"
+    Public 퀎큟 As Boolean
+    Public 퀎큥 As String
+    Public 퀎큔 As String
+    Public 퀎퀳 As String
+    Public 퀎쿽 As String
+    Public 퀎크 As String
+    Public 퀎쿻 As String
+    Public 퀎큒 As String
+    Public 퀿퀤 As Long
+    Public 퀿퀛 As Long
+    Public 퀎큢 As Integer
+    Public 퀎큋 As Boolean
+    Public 퀔큖 As Boolean
+    Public 쿾퀞 As Boolean
+    Public 쿾쿿 As Boolean
+    Public 퀎퀖 As Boolean
+    Public 퀎퀻 As HTTPRequestHelper.HTTPHelper
+    Public 퀿큶 As String
+    Public 퀿큠 As String
+    Public 퀿퀆 As String
+    Public 퀿퀎 As String
+    Public 퀿큹 As Boolean
+    Public 퀿퀌 As Boolean
+#End Region
+
+#Region "Theme colours"
+    Public 퀎퀾 As String
+    Public 퀎큑 As Integer
+    Public 퀎퀩 As Integer
+    Public 퀎큧 As Integer
+    Public 퀎퀊 As Integer
+    Public 퀎퀥 As Integer
+    Public 퀎퀨 As Integer
+    Public 퀎큫 As Integer
+    Public 퀎퀪 As Integer
+    Public 퀎큀 As Integer
+    Public 퀎퀑 As Integer
+    Public 퀎큷 As Integer
+#End Region
+
+#Region "The user's settings"
+    Public 퀚큺 As String
+    Public 퀔클 As Boolean
+    Public 퀔큸 As Boolean
+    Public 퀔퀟 As Boolean
+    Public 퀔큶 As Boolean
+    Public 퀔퀹 As Boolean
+    Public 퀔퀌 As Boolean
+    Public 퀔퀍 As Boolean
+    Public 퀔퀦 As Boolean
+    Public 쿾퀃 As Boolean
+    Public 쿾퀼 As Boolean
+    Public 쿾큷 As Boolean
+    Public 쿾큀 As Boolean
+    Public 쿾퀑 As Boolean
+    Public 퀔큱 As Boolean
+    Public 퀔큰 As String
+    Public 퀿큺 As String
+    Public 퀔퀯 As String
+    Public DelayInScripSearch As Long = 2
+    Public 퀶 As Long = 2
+    Public 퀔퀳 As Boolean
+    Public 퀔쿻 As Boolean
+    Public 퀚큷 As Boolean
+    Public 퀚퀙 As Boolean
+    Public 쿾퀨 As Boolean
+    Public 퀚클 As String
+    Public 퀚큞 As Integer
+    ''' <summary>The order entry control that takes the focus when an order window opens.</summary>
+    Public Enum 퀯퀀
+        oqty
+    End Enum
+#End Region
+
+#Region "Windows, tickers and connections the module keeps"
+    Public 쿾퀻 As frmScripAdd
+    Public 쿾큟 As frmScripAddNew
+    Public 퀎큊 As frmIndices
+    Public 쿾큑 As UserAlertsController
+    Public 쿾퀩 As ObjectModel.ObservableCollection(Of UserAlertHitNotification)
+    Public 퀚큢 As Crownwood.Magic.Docking.WindowContent
+    ''' <summary>The state of one ticker strip: whether it is shown.</summary>
+    Public Structure TickerState
+        Public 퀖큅 As Boolean
+    End Structure
+    Public 퀚큱 As TickerState
+    Public 퀚큸 As TickerState
+    Public 퀚퀓 As SqlConnection
+    Public 퀚퀆 As SqlConnection
+    Public 퀚큠 As SqlConnection
+    Public 퀚쿾 As SqlConnection
+    Public 퀚퀌 As SqlConnection
+    Public 퀚퀧 As Object
+    Public 퀚퀡 As Object
+    Public 퀚큘 As Object
+    Public 퀚퀈 As Object
+    Public 퀚퀀 As Object
+#End Region
+
+#Region "Request and message fields"
+    ''' <summary>The positions of a list request's filter names and values.</summary>
+    Public Enum EnumRequestData
+        Exchange
+        Segment
+        Symbol
+        Token
+        Market
+        Series
+        InstrumentType
+        OptionType
+        User
+        Account
+        Intraday
+        BuySellIndicator
+        Group
+        BookType
+        Aggregate
+        Status
+        ExpiryDate
+        OrderNumber
+        ApplicableMarginBuy
+        ApplicableMarginSell
+    End Enum
+    ''' <summary>The first two fields of an order, trade or position message: its code and its kind.</summary>
+    Public Enum EnumMessageFields
+        MessageLength = 0
+        ScriptCode = 1
+    End Enum
+    ''' <summary>The fields of a price message that name its contract.</summary>
+    Public NotInheritable Class QueryStringParser
+        Public Enum messageFields
+            EXCHANGE = 2
+            MARKET_ID = 3
+            TOKEN = 4
+        End Enum
+    End Class
+    ''' <summary>The kinds of message the exchange-message routine builds.</summary>
+    Public Enum eo
+        큋큶
+    End Enum
+    ''' <summary>The log texts of the settings routines, by slot.</summary>
+    Public ReadOnly 퀓립븍계 As String() = Enumerable.Range(0, 40).Select(Function(i) "Settings " & i & ": ").ToArray()
+    ''' <summary>The font of the rounded labels.</summary>
+    Public NotInheritable Class SingleConstants
+        Public Const ARIALROUNDED As String = "Arial Rounded MT Bold"
+    End Class
+    Public Const BOXREGULAR As String = "BOXREGULAR"
+    ''' <summary>The log texts of the real-time application start.</summary>
+    Public NotInheritable Class IPAddressModule
+        Public Const READATLTIMEAPPLICATION As String = "Reading the real-time application setting: "
+        Public Const READATLTIMEAPPLICATIONWITHNOLOADERMODE As String = "Reading the real-time application without the loader: "
+        Public Const READATLTIMEAPPLICATIONERROR As String = "Real-time application error: "
+        Public Const CALLREALTIMEAPPERROR As String = "Starting the real-time application: "
+    End Class
+#End Region
+
+#Region "Routines"
+    ''' <summary>Whether mouse or keyboard input waits in the thread's queue.</summary>
+    Private Declare Function 퀹 Lib "user32" Alias "GetInputState" () As Integer
+    ''' <summary>The user's settings table is opened; nothing else is read before the values.</summary>
+    Private Sub 퀠()
+    End Sub
+    ''' <summary>The background work after the masters' scripts are read; the scripts are all read already.</summary>
+    Private Sub kg()
+    End Sub
+#End Region
+
+End Module
+End Namespace

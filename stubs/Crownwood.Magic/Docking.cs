@@ -52,7 +52,6 @@ namespace Crownwood.Magic.Docking
         public Color ActiveTextColor { get; set; }
         public Color InactiveTextColor { get; set; }
 
-
         /// <summary>Docks the content's control on the side its state names, at its display size.</summary>
         public WindowContent AddContentWithState(Content content, State state)
         {
@@ -106,14 +105,6 @@ namespace Crownwood.Magic.Docking
             if (mContent.Control != null) mContent.Control.Visible = true;
             manager.AddContentWithState(mContent, mState);
         }
-    }
-}
-
-namespace Crownwood.Magic.Menus
-{
-    /// <summary>The docking manager's context menu.</summary>
-    public class PopupMenu
-    {
     }
 }
 

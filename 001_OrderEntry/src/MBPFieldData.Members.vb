@@ -4,7 +4,7 @@
 Partial Class MBPFieldData
 
     Friend NotInheritable Class SharedConstants
-        Public Const STR_blank As String = ""
+        Public Shared STR_blank As Object
     End Class
 
 End Class

@@ -3,11 +3,11 @@
 ''' </summary>
 Partial Class MarketWatchLegInfo
 
-    Friend exchange As Object
+    Friend WithEvents exchange As New GUI.cmpTextbox
 
     Friend fields As Object
 
-    Friend market As Object
+    Friend WithEvents market As New GUI.cmpTextbox
 
     Friend textBox As Object
 

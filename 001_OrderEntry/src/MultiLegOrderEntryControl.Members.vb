@@ -5,6 +5,8 @@ Partial Class MultiLegOrderEntryControl
 
     Friend Const BOLT_USER_VALUE As String = "BOLT_USER_VALUE"
 
+    Friend WithEvents btnbrwsebtn As New GUI.cmpTextbox
+
     Friend clstrNoEQD As Object
 
     Friend WithEvents cmbScrip As New GUI.cmpCombobox
@@ -15,9 +17,13 @@ Partial Class MultiLegOrderEntryControl
 
     Friend enumLMMFEDealerHoliday As Object
 
-    Friend NotInheritable Class ExpBtnCashBrowse
-        Public Const Controls As String = "Controls"
+    Friend NotInheritable Class ExchangeControl
+        Public Const TextChanged As String = "TextChanged"
     End Class
+
+    Friend Const ExpBtnCashBrowse As String = "ExpBtnCashBrowse"
+
+    Friend WithEvents ExpBtnDerBrowse As New GUI.cmpTextbox
 
     Friend Const ExpCutControl As String = "ExpCutControl"
 
@@ -61,15 +67,17 @@ Partial Class MultiLegOrderEntryControl
 
     Friend Const fZero As String = "0"
 
-    Friend Const GetCombTransactionType As String = "GetCombTransactionType"
+    Friend WithEvents GetCombTransactionType As New GUI.cmpTextbox
 
-    Friend Const GetTxtInstrumentMinQty As String = "GetTxtInstrumentMinQty"
+    Friend WithEvents GetTxtInstrumentMinQty As New GUI.cmpTextbox
 
-    Friend Const GetTxtInstrumentPortFolBrokerId As String = "GetTxtInstrumentPortFolBrokerId"
+    Friend Function GetTxtInstrumentPortFolBrokerId() As Object
+        Return Nothing
+    End Function
 
-    Friend Const GetTxtInstrumentPrice As String = "GetTxtInstrumentPrice"
+    Friend WithEvents GetTxtInstrumentPrice As New GUI.cmpTextbox
 
-    Friend Const GetTxtInstrumentQty As String = "GetTxtInstrumentQty"
+    Friend WithEvents GetTxtInstrumentQty As New GUI.cmpTextbox
 
     Friend gStrMesUp As String = String.Empty
 
@@ -112,9 +120,23 @@ Partial Class MultiLegOrderEntryControl
     Friend Sub SendToServer(Optional ByVal p1 As Object = Nothing)
     End Sub
 
+    Friend WithEvents Symbolbtnbrowse As New GUI.cmpTextbox
+
+    Friend WithEvents SymbolControl1 As New GUI.cmpTextbox
+
+    Friend WithEvents SymbolControl2 As New GUI.cmpTextbox
+
+    Friend WithEvents SymbolControl3 As New GUI.cmpTextbox
+
     Friend Const SymbolControl4 As String = "SymbolControl4"
 
     Friend Const SymbolControl5 As String = "SymbolControl5"
+
+    Friend WithEvents SymbolControl6 As New GUI.cmpTextbox
+
+    Friend WithEvents SymbolControl7 As New GUI.cmpTextbox
+
+    Friend WithEvents TriggerControl As New GUI.cmpTextbox
 
     Friend WithEvents txtPrice As New GUI.cmpTextbox
 

@@ -3,11 +3,13 @@
 ''' </summary>
 Partial Class ScriptAddControl
 
-    Friend Const CmbContractType As String = "CmbContractType"
+    Friend Function CmbContractType() As Object
+        Return Nothing
+    End Function
 
-    Friend Const EquityControl As String = "EquityControl"
+    Friend EquityControl As Object
 
-    Friend Const FutureControl As String = "FutureControl"
+    Friend FutureControl As Object
 
     Friend Function GetContract(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing) As Object
         Return Nothing
@@ -17,7 +19,7 @@ Partial Class ScriptAddControl
         Return Nothing
     End Function
 
-    Friend Const InstrumentControl As String = "InstrumentControl"
+    Friend InstrumentControl As Object
 
     Friend Const KeyExchange As String = "KeyExchange"
 
@@ -53,21 +55,35 @@ Partial Class ScriptAddControl
 
     Friend m_strDefaultExchange As String = String.Empty
 
-    Friend MainFormInstance As Object
+    Friend NotInheritable Class MainFormInstance
+        Public Shared ctlDockHost As Object
+    End Class
 
-    Friend pComboBoxE As Object
+    Friend Function pComboBoxE() As Object
+        Return Nothing
+    End Function
 
-    Friend pComboBoxM As Object
+    Friend Function pComboBoxM() As Object
+        Return Nothing
+    End Function
 
-    Friend pComboBoxS As Object
+    Friend Function pComboBoxS() As Object
+        Return Nothing
+    End Function
 
-    Friend pComboBoxSLB As Object
+    Friend Function pComboBoxSLB() As Object
+        Return Nothing
+    End Function
 
-    Friend pEquityCombo As Object
+    Friend Function pEquityCombo() As Object
+        Return Nothing
+    End Function
 
-    Friend pRepoControl As Object
+    Friend Function pRepoControl() As Object
+        Return Nothing
+    End Function
 
-    Friend Const RepoControl As String = "RepoControl"
+    Friend RepoControl As Object
 
     Friend Sub ResetContractSelectorAndControls(Optional ByVal p1 As Object = Nothing)
     End Sub
@@ -78,9 +94,9 @@ Partial Class ScriptAddControl
         Return Nothing
     End Function
 
-    Friend Const SLBControl As String = "SLBControl"
+    Friend SLBControl As Object
 
-    Friend Const SymbolControl As String = "SymbolControl"
+    Friend SymbolControl As Object
 
     Friend thdSendData As Object
 

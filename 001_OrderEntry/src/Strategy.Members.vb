@@ -6,8 +6,8 @@ Partial Class Strategy
     Friend NotInheritable Class ClientConstants
         Public Const PROC_CHAR_CALLMODE As String = "PROC_CHAR_CALLMODE"
         Public Const PROC_CHAR_CMPCODE As String = "PROC_CHAR_CMPCODE"
-        Public Const PROC_CHAR_Instrument As String = "PROC_CHAR_Instrument"
-        Public Const RULE_FN_AutoQuote_GetLTP As String = "RULE_FN_AutoQuote_GetLTP"
+        Public Shared PROC_CHAR_Instrument As Object
+        Public Shared RULE_FN_AutoQuote_GetLTP As Object
     End Class
 
     Friend Shared modValueStore As Object

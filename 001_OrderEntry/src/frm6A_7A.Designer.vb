@@ -132,7 +132,7 @@ Partial Class frm6A_7A
         Me.pnlOrderEntry.Controls.Add(Me.lblSettlementNo)
         Me.pnlOrderEntry.Controls.Add(Me.lblDelivery)
         Me.pnlOrderEntry.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.pnlOrderEntry.Font = New System.Drawing.Font(Constants.Font.Name, 8.25!, System.Drawing.FontStyle.Bold)
+        Me.pnlOrderEntry.Font = New System.Drawing.Font(Constants.General.FONT_NAME, 8.25!, System.Drawing.FontStyle.Bold)
         Me.pnlOrderEntry.ForeColor = System.Drawing.SystemColors.ControlText
         Me.pnlOrderEntry.Location = New System.Drawing.Point(0, 263)
         Me.pnlOrderEntry.Name = "pnlOrderEntry"
@@ -147,7 +147,7 @@ Partial Class frm6A_7A
         Me.chkBlockDeal.BackColor = System.Drawing.SystemColors.Control
         Me.chkBlockDeal.Checked = True
         Me.chkBlockDeal.CheckState = System.Windows.Forms.CheckState.Checked
-        Me.chkBlockDeal.Font = New System.Drawing.Font(Constants.Font.Name, 8.25!)
+        Me.chkBlockDeal.Font = New System.Drawing.Font(Constants.General.FONT_NAME, 8.25!)
         Me.chkBlockDeal.ForeColor = System.Drawing.SystemColors.ControlText
         Me.chkBlockDeal.Location = New System.Drawing.Point(556, 47)
         Me.chkBlockDeal.Name = "chkBlockDeal"
@@ -163,7 +163,7 @@ Partial Class frm6A_7A
         '
         Me.btnRefresh.ChangeBackGroundImageAtRunTime = False
         Me.btnRefresh.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.btnRefresh.Font = New System.Drawing.Font(Constants.Font.Name, 8.25!, System.Drawing.FontStyle.Bold)
+        Me.btnRefresh.Font = New System.Drawing.Font(Constants.General.FONT_NAME, 8.25!, System.Drawing.FontStyle.Bold)
         Me.btnRefresh.Location = New System.Drawing.Point(739, 71)
         Me.btnRefresh.Name = "btnRefresh"
         Me.btnRefresh.OverrideForeColor = False
@@ -176,7 +176,7 @@ Partial Class frm6A_7A
         '
         Me.btnADD.ChangeBackGroundImageAtRunTime = False
         Me.btnADD.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.btnADD.Font = New System.Drawing.Font(Constants.Font.Name, 8.25!, System.Drawing.FontStyle.Bold)
+        Me.btnADD.Font = New System.Drawing.Font(Constants.General.FONT_NAME, 8.25!, System.Drawing.FontStyle.Bold)
         Me.btnADD.Location = New System.Drawing.Point(842, 71)
         Me.btnADD.Name = "btnADD"
         Me.btnADD.OverrideForeColor = False
@@ -190,7 +190,7 @@ Partial Class frm6A_7A
         Me.lblComments.AutoSize = True
         Me.lblComments.BackColor = System.Drawing.SystemColors.Control
         Me.lblComments.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.lblComments.Font = New System.Drawing.Font(Constants.Font.Name, 8.25!)
+        Me.lblComments.Font = New System.Drawing.Font(Constants.General.FONT_NAME, 8.25!)
         Me.lblComments.ForeColor = System.Drawing.SystemColors.ControlText
         Me.lblComments.Location = New System.Drawing.Point(643, 47)
         Me.lblComments.Name = "lblComments"
@@ -205,7 +205,7 @@ Partial Class frm6A_7A
         '
         Me.txtComment.BackColor = System.Drawing.Color.White
         Me.txtComment.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.txtComment.Font = New System.Drawing.Font(Constants.Font.Name, 8.25!)
+        Me.txtComment.Font = New System.Drawing.Font(Constants.General.FONT_NAME, 8.25!)
         Me.txtComment.ForeColor = System.Drawing.SystemColors.ControlText
         Me.txtComment.Location = New System.Drawing.Point(698, 45)
         Me.txtComment.Name = "txtComment"
@@ -216,7 +216,7 @@ Partial Class frm6A_7A
         '
         Me.txtContractNumber.BackColor = System.Drawing.Color.White
         Me.txtContractNumber.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.txtContractNumber.Font = New System.Drawing.Font(Constants.Font.Name, 8.25!)
+        Me.txtContractNumber.Font = New System.Drawing.Font(Constants.General.FONT_NAME, 8.25!)
         Me.txtContractNumber.ForeColor = System.Drawing.SystemColors.ControlText
         Me.txtContractNumber.Location = New System.Drawing.Point(529, 14)
         Me.txtContractNumber.Name = "txtContractNumber"
@@ -228,7 +228,7 @@ Partial Class frm6A_7A
         Me.lblSettDate.AutoSize = True
         Me.lblSettDate.BackColor = System.Drawing.SystemColors.Control
         Me.lblSettDate.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.lblSettDate.Font = New System.Drawing.Font(Constants.Font.Name, 8.25!)
+        Me.lblSettDate.Font = New System.Drawing.Font(Constants.General.FONT_NAME, 8.25!)
         Me.lblSettDate.ForeColor = System.Drawing.SystemColors.ControlText
         Me.lblSettDate.Location = New System.Drawing.Point(301, 47)
         Me.lblSettDate.Name = "lblSettDate"
@@ -242,7 +242,7 @@ Partial Class frm6A_7A
         'dtpSettelmentDate
         '
         Me.dtpSettelmentDate.CustomFormat = "dd MMM yyyy"
-        Me.dtpSettelmentDate.Font = New System.Drawing.Font(Constants.Font.Name, 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.dtpSettelmentDate.Font = New System.Drawing.Font(Constants.General.FONT_NAME, 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.dtpSettelmentDate.Format = System.Windows.Forms.DateTimePickerFormat.Custom
         Me.dtpSettelmentDate.Location = New System.Drawing.Point(355, 45)
         Me.dtpSettelmentDate.Name = "dtpSettelmentDate"
@@ -253,7 +253,7 @@ Partial Class frm6A_7A
         '
         Me.txtSettlementNo.BackColor = System.Drawing.Color.White
         Me.txtSettlementNo.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.txtSettlementNo.Font = New System.Drawing.Font(Constants.Font.Name, 8.25!)
+        Me.txtSettlementNo.Font = New System.Drawing.Font(Constants.General.FONT_NAME, 8.25!)
         Me.txtSettlementNo.ForeColor = System.Drawing.SystemColors.ControlText
         Me.txtSettlementNo.Location = New System.Drawing.Point(227, 45)
         Me.txtSettlementNo.Name = "txtSettlementNo"
@@ -264,7 +264,7 @@ Partial Class frm6A_7A
         '
         Me.txtContractValue.BackColor = System.Drawing.Color.White
         Me.txtContractValue.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.txtContractValue.Font = New System.Drawing.Font(Constants.Font.Name, 8.25!)
+        Me.txtContractValue.Font = New System.Drawing.Font(Constants.General.FONT_NAME, 8.25!)
         Me.txtContractValue.ForeColor = System.Drawing.SystemColors.ControlText
         Me.txtContractValue.Location = New System.Drawing.Point(698, 14)
         Me.txtContractValue.Name = "txtContractValue"
@@ -275,7 +275,7 @@ Partial Class frm6A_7A
         '
         Me.cboDelivery.BackColor = System.Drawing.Color.White
         Me.cboDelivery.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.cboDelivery.Font = New System.Drawing.Font(Constants.Font.Name, 8.25!)
+        Me.cboDelivery.Font = New System.Drawing.Font(Constants.General.FONT_NAME, 8.25!)
         Me.cboDelivery.ForeColor = System.Drawing.SystemColors.ControlText
         Me.cboDelivery.FormattingEnabled = True
         Me.cboDelivery.IS_ReadOnly = False
@@ -290,7 +290,7 @@ Partial Class frm6A_7A
         Me.lblContractDate.AutoSize = True
         Me.lblContractDate.BackColor = System.Drawing.SystemColors.Control
         Me.lblContractDate.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.lblContractDate.Font = New System.Drawing.Font(Constants.Font.Name, 8.25!)
+        Me.lblContractDate.Font = New System.Drawing.Font(Constants.General.FONT_NAME, 8.25!)
         Me.lblContractDate.ForeColor = System.Drawing.SystemColors.ControlText
         Me.lblContractDate.Location = New System.Drawing.Point(778, 17)
         Me.lblContractDate.Name = "lblContractDate"
@@ -304,7 +304,7 @@ Partial Class frm6A_7A
         'dtpContractDate
         '
         Me.dtpContractDate.CustomFormat = "dd MMM yyyy"
-        Me.dtpContractDate.Font = New System.Drawing.Font(Constants.Font.Name, 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.dtpContractDate.Font = New System.Drawing.Font(Constants.General.FONT_NAME, 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.dtpContractDate.Format = System.Windows.Forms.DateTimePickerFormat.Custom
         Me.dtpContractDate.Location = New System.Drawing.Point(851, 14)
         Me.dtpContractDate.Name = "dtpContractDate"
@@ -315,7 +315,7 @@ Partial Class frm6A_7A
         '
         Me.txtCustodian.BackColor = System.Drawing.Color.White
         Me.txtCustodian.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.txtCustodian.Font = New System.Drawing.Font(Constants.Font.Name, 8.25!)
+        Me.txtCustodian.Font = New System.Drawing.Font(Constants.General.FONT_NAME, 8.25!)
         Me.txtCustodian.ForeColor = System.Drawing.SystemColors.ControlText
         Me.txtCustodian.Location = New System.Drawing.Point(62, 14)
         Me.txtCustodian.Name = "txtCustodian"
@@ -328,7 +328,7 @@ Partial Class frm6A_7A
         Me.ctlSymbols.Choices = New String() {}
         Me.ctlSymbols.ChoiceswithBlank = New String() {}
         Me.ctlSymbols.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.ctlSymbols.Font = New System.Drawing.Font(Constants.Font.Name, 8.25!)
+        Me.ctlSymbols.Font = New System.Drawing.Font(Constants.General.FONT_NAME, 8.25!)
         Me.ctlSymbols.ForeColor = System.Drawing.SystemColors.ControlText
         Me.ctlSymbols.FormattingEnabled = True
         Me.ctlSymbols.IS_ReadOnly = False
@@ -343,7 +343,7 @@ Partial Class frm6A_7A
         Me.lblScrip.AutoSize = True
         Me.lblScrip.BackColor = System.Drawing.SystemColors.Control
         Me.lblScrip.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.lblScrip.Font = New System.Drawing.Font(Constants.Font.Name, 8.25!)
+        Me.lblScrip.Font = New System.Drawing.Font(Constants.General.FONT_NAME, 8.25!)
         Me.lblScrip.ForeColor = System.Drawing.SystemColors.ControlText
         Me.lblScrip.Location = New System.Drawing.Point(185, 17)
         Me.lblScrip.Name = "lblScrip"
@@ -358,7 +358,7 @@ Partial Class frm6A_7A
         '
         Me.txtVolume.BackColor = System.Drawing.Color.White
         Me.txtVolume.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.txtVolume.Font = New System.Drawing.Font(Constants.Font.Name, 8.25!)
+        Me.txtVolume.Font = New System.Drawing.Font(Constants.General.FONT_NAME, 8.25!)
         Me.txtVolume.ForeColor = System.Drawing.SystemColors.ControlText
         Me.txtVolume.Location = New System.Drawing.Point(372, 14)
         Me.txtVolume.Name = "txtVolume"
@@ -370,7 +370,7 @@ Partial Class frm6A_7A
         Me.lblLoginId.AutoSize = True
         Me.lblLoginId.BackColor = System.Drawing.SystemColors.Control
         Me.lblLoginId.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.lblLoginId.Font = New System.Drawing.Font(Constants.Font.Name, 8.25!)
+        Me.lblLoginId.Font = New System.Drawing.Font(Constants.General.FONT_NAME, 8.25!)
         Me.lblLoginId.ForeColor = System.Drawing.SystemColors.ControlText
         Me.lblLoginId.Location = New System.Drawing.Point(1, 47)
         Me.lblLoginId.Name = "lblLoginId"
@@ -385,7 +385,7 @@ Partial Class frm6A_7A
         '
         Me.ctlBackOfficeID.BackColor = System.Drawing.SystemColors.Control
         Me.ctlBackOfficeID.CheckInstrumentFlag = False
-        Me.ctlBackOfficeID.Font = New System.Drawing.Font(Constants.Font.Name, 8.25!)
+        Me.ctlBackOfficeID.Font = New System.Drawing.Font(Constants.General.FONT_NAME, 8.25!)
         Me.ctlBackOfficeID.ForeColor = System.Drawing.SystemColors.ControlText
         Me.ctlBackOfficeID.Location = New System.Drawing.Point(42, 45)
         Me.ctlBackOfficeID.LoginDetails = Nothing
@@ -403,7 +403,7 @@ Partial Class frm6A_7A
         Me.grpBuySell.Controls.Add(Me.radBuy)
         Me.grpBuySell.Controls.Add(Me.chkSell)
         Me.grpBuySell.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.grpBuySell.Font = New System.Drawing.Font(Constants.Font.Name, 8.25!)
+        Me.grpBuySell.Font = New System.Drawing.Font(Constants.General.FONT_NAME, 8.25!)
         Me.grpBuySell.ForeColor = System.Drawing.SystemColors.ControlText
         Me.grpBuySell.Location = New System.Drawing.Point(136, -3)
         Me.grpBuySell.Name = "grpBuySell"
@@ -419,7 +419,7 @@ Partial Class frm6A_7A
         Me.radBuy.AutoSize = True
         Me.radBuy.BackColor = System.Drawing.SystemColors.Control
         Me.radBuy.Checked = True
-        Me.radBuy.Font = New System.Drawing.Font(Constants.Font.Name, 8.25!)
+        Me.radBuy.Font = New System.Drawing.Font(Constants.General.FONT_NAME, 8.25!)
         Me.radBuy.ForeColor = System.Drawing.SystemColors.ControlText
         Me.radBuy.Location = New System.Drawing.Point(4, 9)
         Me.radBuy.Name = "radBuy"
@@ -436,7 +436,7 @@ Partial Class frm6A_7A
         '
         Me.chkSell.AutoSize = True
         Me.chkSell.BackColor = System.Drawing.SystemColors.Control
-        Me.chkSell.Font = New System.Drawing.Font(Constants.Font.Name, 8.25!)
+        Me.chkSell.Font = New System.Drawing.Font(Constants.General.FONT_NAME, 8.25!)
         Me.chkSell.ForeColor = System.Drawing.SystemColors.ControlText
         Me.chkSell.Location = New System.Drawing.Point(4, 27)
         Me.chkSell.Name = "chkSell"
@@ -453,7 +453,7 @@ Partial Class frm6A_7A
         Me.lblQty.AutoSize = True
         Me.lblQty.BackColor = System.Drawing.SystemColors.Control
         Me.lblQty.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.lblQty.Font = New System.Drawing.Font(Constants.Font.Name, 8.25!)
+        Me.lblQty.Font = New System.Drawing.Font(Constants.General.FONT_NAME, 8.25!)
         Me.lblQty.ForeColor = System.Drawing.SystemColors.ControlText
         Me.lblQty.Location = New System.Drawing.Point(346, 17)
         Me.lblQty.Name = "lblQty"
@@ -469,7 +469,7 @@ Partial Class frm6A_7A
         Me.lblContractValue.AutoSize = True
         Me.lblContractValue.BackColor = System.Drawing.SystemColors.Control
         Me.lblContractValue.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.lblContractValue.Font = New System.Drawing.Font(Constants.Font.Name, 8.25!)
+        Me.lblContractValue.Font = New System.Drawing.Font(Constants.General.FONT_NAME, 8.25!)
         Me.lblContractValue.ForeColor = System.Drawing.SystemColors.ControlText
         Me.lblContractValue.Location = New System.Drawing.Point(618, 17)
         Me.lblContractValue.Name = "lblContractValue"
@@ -485,7 +485,7 @@ Partial Class frm6A_7A
         Me.lblContractNo.AutoSize = True
         Me.lblContractNo.BackColor = System.Drawing.SystemColors.Control
         Me.lblContractNo.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.lblContractNo.Font = New System.Drawing.Font(Constants.Font.Name, 8.25!)
+        Me.lblContractNo.Font = New System.Drawing.Font(Constants.General.FONT_NAME, 8.25!)
         Me.lblContractNo.ForeColor = System.Drawing.SystemColors.ControlText
         Me.lblContractNo.Location = New System.Drawing.Point(441, 17)
         Me.lblContractNo.Name = "lblContractNo"
@@ -501,7 +501,7 @@ Partial Class frm6A_7A
         Me.lblCustodianID.AutoSize = True
         Me.lblCustodianID.BackColor = System.Drawing.SystemColors.Control
         Me.lblCustodianID.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.lblCustodianID.Font = New System.Drawing.Font(Constants.Font.Name, 8.25!)
+        Me.lblCustodianID.Font = New System.Drawing.Font(Constants.General.FONT_NAME, 8.25!)
         Me.lblCustodianID.ForeColor = System.Drawing.SystemColors.ControlText
         Me.lblCustodianID.Location = New System.Drawing.Point(1, 17)
         Me.lblCustodianID.Name = "lblCustodianID"
@@ -517,7 +517,7 @@ Partial Class frm6A_7A
         Me.lblSettlementNo.AutoSize = True
         Me.lblSettlementNo.BackColor = System.Drawing.SystemColors.Control
         Me.lblSettlementNo.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.lblSettlementNo.Font = New System.Drawing.Font(Constants.Font.Name, 8.25!)
+        Me.lblSettlementNo.Font = New System.Drawing.Font(Constants.General.FONT_NAME, 8.25!)
         Me.lblSettlementNo.ForeColor = System.Drawing.SystemColors.ControlText
         Me.lblSettlementNo.Location = New System.Drawing.Point(186, 47)
         Me.lblSettlementNo.Name = "lblSettlementNo"
@@ -533,7 +533,7 @@ Partial Class frm6A_7A
         Me.lblDelivery.AutoSize = True
         Me.lblDelivery.BackColor = System.Drawing.SystemColors.Control
         Me.lblDelivery.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.lblDelivery.Font = New System.Drawing.Font(Constants.Font.Name, 8.25!)
+        Me.lblDelivery.Font = New System.Drawing.Font(Constants.General.FONT_NAME, 8.25!)
         Me.lblDelivery.ForeColor = System.Drawing.SystemColors.ControlText
         Me.lblDelivery.Location = New System.Drawing.Point(441, 47)
         Me.lblDelivery.Name = "lblDelivery"

@@ -10,8 +10,8 @@ Partial Class frm6A_7A
     Friend BOWeb As Object
 
     Friend NotInheritable Class DropDownCombo
-        Public Const OATS_Cust_Type_Institutional As String = "OATS_Cust_Type_Institutional"
-        Public Const OATS_Cust_Type_Retail_Text As String = "OATS_Cust_Type_Retail_Text"
+        Public Shared OATS_Cust_Type_Institutional As Object
+        Public Shared OATS_Cust_Type_Retail_Text As Object
     End Class
 
     Friend NotInheritable Class DropDownContract
@@ -39,8 +39,8 @@ Partial Class frm6A_7A
     End Class
 
     Friend NotInheritable Class RadioOptions
-        Public Const N As String = "N"
-        Public Const Y As String = "Y"
+        Public Shared N As Object
+        Public Shared Y As Object
     End Class
 
     Friend Const Segment As String = "Segment"

@@ -9,7 +9,9 @@ Partial Class frmDeptOrderEntryPanel
         Public Const T2 As String = "T2"
     End Class
 
-    Friend Const CascadingCombosDeptOrderSide As String = "CascadingCombosDeptOrderSide"
+    Friend Function CascadingCombosDeptOrderSide() As Object
+        Return Nothing
+    End Function
 
     Friend WithEvents chkCode As New GUI.cmpCheckbox
 
@@ -29,7 +31,7 @@ Partial Class frmDeptOrderEntryPanel
         End Get
     End Property
 
-    Friend cntrlLoginBackOfficeId As Object
+    Friend WithEvents cntrlLoginBackOfficeId As New LoginBackOfficeIdControl.BackOffice
 
     Friend NotInheritable Class DearlingDeskTools
         Public Const DearlingDeskTools As String = "DearlingDeskTools"
@@ -57,9 +59,11 @@ Partial Class frmDeptOrderEntryPanel
         Return Nothing
     End Function
 
-    Friend groupboxCoupon As Object
+    Friend WithEvents groupboxCoupon As New GUI.cmpTextbox
 
-    Friend Const HidePanel As String = "HidePanel"
+    Friend Function HidePanel() As Object
+        Return Nothing
+    End Function
 
     Friend NotInheritable Class Labels
         Public Const CouponRate As String = "CouponRate"
@@ -97,17 +101,25 @@ Partial Class frmDeptOrderEntryPanel
         Public Const SystemMessage As String = "SystemMessage"
     End Class
 
-    Friend Const RequestSequenceNumber As String = "RequestSequenceNumber"
+    Friend Function RequestSequenceNumber() As Object
+        Return Nothing
+    End Function
 
     Friend NotInheritable Class Reserve
         Public Const CARACTER_ENTER_LOWER As String = "CARACTER_ENTER_LOWER"
     End Class
 
-    Friend Const ResetSequenceNumber As String = "ResetSequenceNumber"
+    Friend Function ResetSequenceNumber() As Object
+        Return Nothing
+    End Function
 
-    Friend Const SetMarket As String = "SetMarket"
+    Friend Function SetMarket(Optional ByVal p1 As Object = Nothing) As Object
+        Return Nothing
+    End Function
 
-    Friend Const SetRetentionDate As String = "SetRetentionDate"
+    Friend Function SetRetentionDate(Optional ByVal p1 As Object = Nothing) As Object
+        Return Nothing
+    End Function
 
     Friend SkipBackColorOverride As Object
 

@@ -9,7 +9,11 @@ Partial Class frmELRANIXStocks
 
     Friend gblnDeployAtClient As Boolean
 
-    Friend GlobalMembers As Object
+    Friend NotInheritable Class GlobalMembers
+        Public Shared reportServerName As Object
+        Public Shared strExceptionInReport As Object
+        Public Shared strRemoveKeySkipWord As Object
+    End Class
 
     Friend gWebLogin As Object
 

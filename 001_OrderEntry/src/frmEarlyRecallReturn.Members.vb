@@ -8,7 +8,7 @@ Partial Class frmEarlyRecallReturn
         Public Const ContractStore As String = "ContractStore"
         Public Const LoginUser As String = "LoginUser"
         Public Const LtpWatchMode As String = "LtpWatchMode"
-        Public Const MainForm As String = "MainForm"
+        Public Shared MainForm As Object
         Public Const MarketHelper As String = "MarketHelper"
         Public Const ScripStore As String = "ScripStore"
     End Class

@@ -569,12 +569,12 @@ Partial Public Class frmFastOrderEntryPanel
             Else
                 ' Outside ZALVITRO, the logged-in user id is sent as the trader id.
                 Dim stNewtraderid As String = String.Empty
-                stNewtraderid = CStr(Constants.Values.Login.UserId)
+                stNewtraderid = CStr(gobjUtilityLoginDetails.UserId)
                 strBuySellMessage.Append(Constants.Values.stringConstantString.ThreeThousandFiftyTwo + stNewtraderid + Constants.Values.stringConstantString.FiveHundredFortyTwo)
             End If
             ' CStr(DateTime.Now) formats with the current culture, so the timestamp text follows
             ' the machine's regional settings.
-            strBuySellMessage.Append(CStr(Constants.Values.Login.UserId) + m_stringSeparator + CStr(System.DateTime.Now) + Constants.Values.stringConstantString.TwoHundredEightyFour)
+            strBuySellMessage.Append(CStr(gobjUtilityLoginDetails.UserId) + m_stringSeparator + CStr(System.DateTime.Now) + Constants.Values.stringConstantString.TwoHundredEightyFour)
 
             strBuySellMessage.Append(ocDerOrderInfo.OrderType + m_stringSeparator)
             strBuySellMessage.Append(m_stringSeparator)
@@ -629,7 +629,7 @@ Partial Public Class frmFastOrderEntryPanel
             strBuySellMessage.Append(ocDerOrderInfo.GoodTillCancel + m_stringSeparator) '699
             strBuySellMessage.Append(ocDerOrderInfo.LTP + m_stringSeparator)
             ' The login key is the final field and has no separator after it.
-            strBuySellMessage.Append(Constants.Values.Login.LoginKeyValue)
+            strBuySellMessage.Append(gobjUtilityConnParameters.LoginKeyValue)
 
             ' This runs before the socket check, so it runs even when the request is not sent.
             SetRetainClient()

@@ -13,7 +13,10 @@ Partial Class frmFastOrderEntryPanel
         Public Const OPEN_LOADER As String = "OPEN_LOADER"
     End Class
 
-    Friend AppGlobal As Object
+    Friend NotInheritable Class AppGlobal
+        Public Const EnableOldScalpUIvalue As String = "EnableOldScalpUIvalue"
+        Public Shared gFormOrderEntryWindowsManager As Object
+    End Class
 
     Friend Const ApplicationTitle As String = "ApplicationTitle"
 
@@ -41,7 +44,7 @@ Partial Class frmFastOrderEntryPanel
 
     Friend WithEvents btnTicket As New GUI.cmpButton
 
-    Friend ButtonControl As Object
+    Friend WithEvents ButtonControl As New GUI.cmpTextbox
 
     Friend ReadOnly Property cbDelivery As System.Windows.Forms.CheckBox
         Get
@@ -61,7 +64,7 @@ Partial Class frmFastOrderEntryPanel
     Friend WithEvents cbPANCustomerSelection As New GUI.cmpCombobox
 
     Friend NotInheritable Class CentralIntegration
-        Public Const CentralUserInfo As String = "CentralUserInfo"
+        Public Shared CentralUserInfo As Object
     End Class
 
     Friend Sub CheckDelivery(Optional ByVal p1 As Object = Nothing)
@@ -119,7 +122,7 @@ Partial Class frmFastOrderEntryPanel
         Public Const Separator As String = "Separator"
     End Class
 
-    Friend DisclosedQtyDTF As Object
+    Friend WithEvents DisclosedQtyDTF As New GUI.cmpTextbox
 
     ''' <summary>The exchange and market tables of the user.</summary>
     Private ReadOnly Property ExchangeMaster As Utilities.UtilitiesHelper.UtilityEMS
@@ -196,9 +199,9 @@ Partial Class frmFastOrderEntryPanel
     End Function
 
     Friend NotInheritable Class KeyMapSettings
-        Public Const COSymbolLength As String = "COSymbolLength"
-        Public Const EQSymbolLength As String = "EQSymbolLength"
-        Public Const ExchangeManager As String = "ExchangeManager"
+        Public Shared COSymbolLength As Object
+        Public Shared EQSymbolLength As Object
+        Public Shared ExchangeManager As Object
     End Class
 
     Friend NotInheritable Class LoginUser
@@ -257,17 +260,20 @@ Partial Class frmFastOrderEntryPanel
     Friend Sub OrderConfirm()
     End Sub
 
-    Friend OrderModes As Object
+    Friend NotInheritable Class OrderModes
+        Public Const Edit As String = "Edit"
+        Public Const [New] As String = "New"
+    End Class
 
     Friend Const PERIOD_DOT As String = "."
 
-    Friend PriceTextBoxRate As Object
+    Friend WithEvents PriceTextBoxRate As New GUI.cmpTextbox
 
     Friend Function ProcessOrderCashNRDWithSocket() As Object
         Return Nothing
     End Function
 
-    Friend QuantityTextBox As Object
+    Friend WithEvents QuantityTextBox As New GUI.cmpTextbox
 
     Friend WithEvents rdgBuy_Proff As New GUI.cmpCheckbox
 
@@ -292,7 +298,9 @@ Partial Class frmFastOrderEntryPanel
     Friend Sub SetFocusOut()
     End Sub
 
-    Friend Const SetFormDetails As String = "SetFormDetails"
+    Friend Function SetFormDetails() As Object
+        Return Nothing
+    End Function
 
     Friend Sub SetOrderTypes()
     End Sub
@@ -320,7 +328,7 @@ Partial Class frmFastOrderEntryPanel
 
     Friend strfill As Object() = New Object(99) {}
 
-    Friend txrPrice As Object
+    Friend WithEvents txrPrice As New GUI.cmpTextbox
 
     Friend WithEvents txtBackOfficeId As New GUI.cmpTextbox
 

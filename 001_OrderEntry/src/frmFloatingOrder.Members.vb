@@ -28,7 +28,7 @@ Partial Class frmFloatingOrder
         End Get
     End Property
 
-    Friend objSnapQuoteWindow As Object
+    Friend WithEvents objSnapQuoteWindow As New GUI.cmpTextbox
 
     Friend objUserConfiguration As Object
 

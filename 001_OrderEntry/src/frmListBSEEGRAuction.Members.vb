@@ -22,8 +22,8 @@ Partial Class frmListBSEEGRAuction
         Public Const TEXT_LABEL_SERIES As String = "TEXT_LABEL_SERIES"
         Public Const TEXT_LABEL_SYMBOL_COLUMN As String = "TEXT_LABEL_SYMBOL_COLUMN"
         Public Const TEXT_LIST_AUCTION As String = "TEXT_LIST_AUCTION"
-        Public Const __TEXT_ERROR_IN_BUSINESSRESPONSE As String = "__TEXT_ERROR_IN_BUSINESSRESPONSE"
-        Public Const __TEXT_ERROR_IN_POPULATELSTVWLISTAUCTIONS As String = "__TEXT_ERROR_IN_POPULATELSTVWLISTAUCTIONS"
+        Public Shared __TEXT_ERROR_IN_BUSINESSRESPONSE As Object
+        Public Shared __TEXT_ERROR_IN_POPULATELSTVWLISTAUCTIONS As Object
     End Class
 
     Friend NotInheritable Class UserMessagesConstants

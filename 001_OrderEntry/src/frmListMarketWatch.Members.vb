@@ -65,7 +65,46 @@ Partial Class frmListMarketWatch
         Return Nothing
     End Function
 
-    Friend Shared ProjectConstants As Object
+    Friend NotInheritable Class ProjectConstants
+        Public Const ALREADY_EXISTS As String = "ALREADY_EXISTS"
+        Public Const DASH As String = "DASH"
+        Public Const DEFAULT_MW_CAN_NOT_UPDATED As String = "DEFAULT_MW_CAN_NOT_UPDATED"
+        Public Const DO_YOU_WANT_TO_DELETE_MW As String = "DO_YOU_WANT_TO_DELETE_MW"
+        Public Const Defaultmarket_watch_successfully As String = "Defaultmarket_watch_successfully"
+        Public Const EQUAL_SYMBOL As String = "EQUAL_SYMBOL"
+        Public Const ERROR_WHILE_IMPORTING_MW As String = "ERROR_WHILE_IMPORTING_MW"
+        Public Const EXCEPTION_FORMULA_ADD As String = "EXCEPTION_FORMULA_ADD"
+        Public Const EXCEPTION_IMPORTED_MW As String = "EXCEPTION_IMPORTED_MW"
+        Public Const HDR_EXPIRY As String = "HDR_EXPIRY"
+        Public Const HDR_OPTION_CHAIN As String = "HDR_OPTION_CHAIN"
+        Public Const IMPORT_MW_EXCEPTION As String = "IMPORT_MW_EXCEPTION"
+        Public Const MARKETWATCH_ALREADY_EXIST_O_RRENAME As String = "MARKETWATCH_ALREADY_EXIST_O_RRENAME"
+        Public Const MARKETWATCH_NOT_SEL_MODIFY As String = "MARKETWATCH_NOT_SEL_MODIFY"
+        Public Const MARKETWATCH_SUCCESSFULLY_DELETED As String = "MARKETWATCH_SUCCESSFULLY_DELETED"
+        Public Const MESSAGE_NO_STOCKS_TO_DISPLAY As String = "MESSAGE_NO_STOCKS_TO_DISPLAY"
+        Public Const MWSCRIP_BUY_OR_SELL As String = "MWSCRIP_BUY_OR_SELL"
+        Public Const MW_ID As String = "MW_ID"
+        Public Const MW_IMPORT_FILTER_XML As String = "MW_IMPORT_FILTER_XML"
+        Public Const MW_NAME As String = "MW_NAME"
+        Public Const MW_NUMBER_OF_LEG As String = "MW_NUMBER_OF_LEG"
+        Public Const NEW_LINE As String = vbCrLf
+        Public Const NO_SCRIP_FOUND As String = "NO_SCRIP_FOUND"
+        Public Const PLEASE_SELECT_MARKETWATCH_TO_DELETE As String = "PLEASE_SELECT_MARKETWATCH_TO_DELETE"
+        Public Const PLEASE_SELECT_MARKETWATCH_TO_OPEN As String = "PLEASE_SELECT_MARKETWATCH_TO_OPEN"
+        Public Const PLEASE_SELECT_NEW_MW_TO_SAVE As String = "PLEASE_SELECT_NEW_MW_TO_SAVE"
+        Public Const STR_EXPIRY_DATE_NOT_SELECTED As String = "STR_EXPIRY_DATE_NOT_SELECTED"
+        Public Const STR_INDUSTRY_NOT_SELECTED As String = "STR_INDUSTRY_NOT_SELECTED"
+        Public Const STR_NO_SCRIP_IS_AVAILABLE_FOR_OPTION_CHAIN As String = "STR_NO_SCRIP_IS_AVAILABLE_FOR_OPTION_CHAIN"
+        Public Const STR_OPTION_CHAIN As String = "STR_OPTION_CHAIN"
+        Public Const STR_SEARCH_TYPE As String = "STR_SEARCH_TYPE"
+        Public Const STR_STRIKE_PRICE_NOT_SELECTED As String = "STR_STRIKE_PRICE_NOT_SELECTED"
+        Public Shared URLFORSaveIndice As Object
+        Public Const USER_ID As String = "USER_ID"
+        Public Const XML_PATH_FOR_SELECT_MW As String = "XML_PATH_FOR_SELECT_MW"
+        Public Const XML_PATH_FOR_SELECT_MWSCRIP As String = "XML_PATH_FOR_SELECT_MWSCRIP"
+        Public Const XML_PATH_FOR_SELECT_MWSCRIPSPANID As String = "XML_PATH_FOR_SELECT_MWSCRIPSPANID"
+        Public Shared blank_ As Object
+    End Class
 
     ''' <summary>The scrips of the masters.</summary>
     Private ReadOnly Property ScripDetails As Utilities.UtilitiesHelper.UtilityScript

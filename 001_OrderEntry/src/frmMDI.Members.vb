@@ -3,13 +3,21 @@
 ''' </summary>
 Partial Class frmMDI
 
-    Friend Const OpenNetPosition As String = "OpenNetPosition"
+    Friend Function OpenNetPosition(Optional ByVal p1 As Object = Nothing) As Object
+        Return Nothing
+    End Function
 
-    Friend Const OpenOrderList As String = "OpenOrderList"
+    Friend Function OpenOrderList(Optional ByVal p1 As Object = Nothing) As Object
+        Return Nothing
+    End Function
 
-    Friend Const OpenUserSettings As String = "OpenUserSettings"
+    Friend Function OpenUserSettings(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing) As Object
+        Return Nothing
+    End Function
 
-    Friend Const ShowMarketMovement As String = "ShowMarketMovement"
+    Friend Function ShowMarketMovement(Optional ByVal p1 As Object = Nothing) As Object
+        Return Nothing
+    End Function
 
     Friend WithEvents tmrLock As New System.Windows.Forms.Timer
 

@@ -51,7 +51,12 @@ Partial Class frmMaintainArbritrageMarketWatch
 
     Friend noOfLegLbl As Object
 
-    Friend PrincapleBackOffice As Object
+    Friend NotInheritable Class PrincapleBackOffice
+        Public Const cFailedToAdd As String = "cFailedToAdd"
+        Public Const cFailedToEdit As String = "cFailedToEdit"
+        Public Shared cFormulaAdded As Object
+        Public Shared cFormulaEdited As Object
+    End Class
 
     Friend strId_Caps As String = String.Empty
 

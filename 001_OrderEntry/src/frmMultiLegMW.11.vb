@@ -652,13 +652,13 @@ Partial Public Class frmMultiLegMW
         If CType(_mdctscrip_Collection, ScriptCollection) IsNot Nothing AndAlso CType(_mdctscrip_Collection, ScriptCollection).Count > 0 Then
 
             objMWSearchEventArgs = New Search.SearchEventArgs(_mdctscrip_Collection, Nothing, EMPTY_STRING)
-            objTemporaryMW = New NewTemporaryMW(TemporaryMarketWatch & GetValue(Constants.FIELD_NAME), objMWSearchEventArgs, TSW_TEMP_MW, False, False, True)
+            objTemporaryMW = New NewTemporaryMW(TemporaryMarketWatch & GetValue(Constants.General.FIELD_NAME), objMWSearchEventArgs, TSW_TEMP_MW, False, False, True)
 
         End If
 
         ' This SLB message is independent of the check above and runs whether or not a watch was
         ' created.
-        If GetValue(Constants.FIELD_MARKET) = MKT_SLB_VALUE Then
+        If GetValue(Constants.General.FIELD_MARKET) = MKT_SLB_VALUE Then
             MyMessage.Show(Messages.strSLBMWMessage, _sendForm, Me.Text, CustomDialogIcons.Information)
         End If
 
@@ -678,9 +678,9 @@ Partial Public Class frmMultiLegMW
         Dim lngToken As Long
         Try
 
-            strExchange = CType(GetValue(Constants.FIELD_EXCHANGE), String)
-            strMarket = CType(GetValue(Constants.FIELD_MARKET), String)
-            strSearch = CType(GetValue(Constants.FIELD_NAME), String)
+            strExchange = CType(GetValue(Constants.General.FIELD_EXCHANGE), String)
+            strMarket = CType(GetValue(Constants.General.FIELD_MARKET), String)
+            strSearch = CType(GetValue(Constants.General.FIELD_NAME), String)
             ' A product type that is not numeric throws here, before the collection is replaced,
             ' so the previous search's scrips are kept.
             lngToken = CLng(GetValue(FIELD_PRODUCTTYPE))

@@ -196,7 +196,7 @@ Partial Public Class frmMultiLegMW
                 ' Fewer parts end in the catch and return String.Empty.
                 Dim stKey() As String = strCurrentKey(0).Split("^"c)
                 ' Any type other than the bid code returns the ask price.
-                If pstrType = Constants.Action.ACTION_CODE_BID Then
+                If pstrType = Constants.General.ACTION_CODE_BID Then
                     Return [Global].CStreamerDepthMap.GetBidPriceFromHash(stKey(0), stKey(1), stKey(2))
                 Else
                     Return [Global].CStreamerDepthMap.GetAskPriceFromHash(stKey(0), stKey(1), stKey(2))
@@ -231,7 +231,7 @@ Partial Public Class frmMultiLegMW
                 Dim strCurrentKey() As String = getCurrentKeys()
                 If strCurrentKey.Length > 0 Then
                     Dim stKey() As String = strCurrentKey(0).Split("^"c)
-                    If pstrType = Constants.Action.ACTION_CODE_BID Then
+                    If pstrType = Constants.General.ACTION_CODE_BID Then
                         Return [Global].CStreamerDepthMap.GetBidPriceFromHash(stKey(0), stKey(1), stKey(2))
                     Else
                         Return [Global].CStreamerDepthMap.GetAskPriceFromHash(stKey(0), stKey(1), stKey(2))
@@ -239,7 +239,7 @@ Partial Public Class frmMultiLegMW
                 End If
             Else
                 Dim strView As String
-                If pstrType = Constants.Action.ACTION_CODE_BID Then
+                If pstrType = Constants.General.ACTION_CODE_BID Then
                     strView = pstrExchangeString & [Global].RES_BID_VIEWPRICE
                 Else
                     strView = pstrExchangeString & [Global].RES_ASK_VIEWPRICE
@@ -512,7 +512,7 @@ Partial Public Class frmMultiLegMW
                             ElseIf objScreenField.DataType = 2 Then
                                 arrValues(objScreenField.Position) = "0"
                             ElseIf objScreenField.DataType = 3 Then
-                                arrValues(objScreenField.Position) = Constants.DEFAULT_DOUBLE_VALUE
+                                arrValues(objScreenField.Position) = Constants.General.DEFAULT_DOUBLE_VALUE
                             End If
                         End If
                     End If

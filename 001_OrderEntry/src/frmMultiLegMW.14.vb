@@ -449,7 +449,7 @@ Partial Public Class frmMultiLegMW
                 Dim objMarketwatchModel As MarketWatchModel = CType(Me.mainWindow.objMKtWatchVM.dataGrid.Items(mCount), MarketWatchModel)
                 ' Cash rows are left out. Each line is exchange, market and token, taken from leg
                 ' 0 only, since multi-leg export is refused earlier.
-                If objMarketwatchModel.MWRFExchange0 <> Constants.CASH Then
+                If objMarketwatchModel.MWRFExchange0 <> Constants.General.CASH Then
                     Dim s As New System.Text.StringBuilder
                     s.Append(objMarketwatchModel.MWRFExchange0).Append(StringLiterals.DELIMITER)
                     s.Append(objMarketwatchModel.MWRFMarket0).Append(StringLiterals.DELIMITER)

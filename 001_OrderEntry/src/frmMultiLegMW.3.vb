@@ -518,8 +518,8 @@ Partial Public Class frmMultiLegMW : Inherits cmpForm : Implements IBaseForm
                 With gobjWinClientCSUserParameters
                     ' One request per added scrip: URL, user id, login key value, watch id and
                     ' scrip key, joined by the parameter separator.
-                    lstrRequest = Constants.MarketwatchConstants.URL_ADD_MARKET_WATCH & gobjWinClientUserData.UserId & Constants.RequestParameterValueSeparator _
-                                  & .LoginKeyValue & Constants.RequestParameterValueSeparator & mintMWId & Constants.RequestParameterValueSeparator & mainWindow.objMKtWatchVM.AddedScrips(i).key0
+                    lstrRequest = Constants.MarketwatchConstants.URL_ADD_MARKET_WATCH & gobjWinClientUserData.UserId & Constants.General.RequestParameterValueSeparator _
+                                  & .LoginKeyValue & Constants.General.RequestParameterValueSeparator & mintMWId & Constants.General.RequestParameterValueSeparator & mainWindow.objMKtWatchVM.AddedScrips(i).key0
 
                     AssignAuditDetails(lstrRequest)
                 End With
@@ -532,8 +532,8 @@ Partial Public Class frmMultiLegMW : Inherits cmpForm : Implements IBaseForm
         If mainWindow.objMKtWatchVM.RemovedScrips IsNot Nothing Then
             For i As Integer = 0 To mainWindow.objMKtWatchVM.RemovedScrips.Count - 1
                 With gobjWinClientCSUserParameters
-                    lstrRequest = Constants.MarketwatchConstants_DeleteScripsOnScroll.URL_REMOVE_SCRIPS_FROM_MARKET_WATCH & gobjWinClientUserData.UserId & Constants.RequestParameterValueSeparator _
-                                  & .LoginKeyValue & Constants.RequestParameterValueSeparator & mintMWId & Constants.RequestParameterValueSeparator & mainWindow.objMKtWatchVM.RemovedScrips(i).key0
+                    lstrRequest = Constants.MarketwatchConstants_DeleteScripsOnScroll.URL_REMOVE_SCRIPS_FROM_MARKET_WATCH & gobjWinClientUserData.UserId & Constants.General.RequestParameterValueSeparator _
+                                  & .LoginKeyValue & Constants.General.RequestParameterValueSeparator & mintMWId & Constants.General.RequestParameterValueSeparator & mainWindow.objMKtWatchVM.RemovedScrips(i).key0
 
                     AssignAuditDetails(lstrRequest)
                 End With

@@ -52,7 +52,7 @@ Partial Public Class frmMultiLegMW
                 If MessageBox.Show(Me, userMessages.questionDeleteMW, mainApp.ApplicationTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Information, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then
                     Dim arrMessages As New ArrayList
                     Dim arrValues As New ArrayList
-                    Dim strKey As String = Constants.EMPTY_STRING
+                    Dim strKey As String = Constants.General.EMPTY_STRING
                     Dim _intSelectedRowCount As Int16
 
                     'adds mw name
@@ -100,11 +100,11 @@ Partial Public Class frmMultiLegMW
                     End If
                     ' Names and values are always added in pairs. This keeps both lists the same
                     ' length, so index i of one matches index i of the other after ToArray.
-                    arrMessages.Add(Constants.EMPTY_STRING)
-                    arrValues.Add(Constants.EMPTY_STRING)
+                    arrMessages.Add(Constants.General.EMPTY_STRING)
+                    arrValues.Add(Constants.General.EMPTY_STRING)
 
-                    arrMessages.Add(Constants.EMPTY_STRING)
-                    arrValues.Add(Constants.EMPTY_STRING)
+                    arrMessages.Add(Constants.General.EMPTY_STRING)
+                    arrValues.Add(Constants.General.EMPTY_STRING)
 
                     'get delete msg
                     Dim strURL As String = Constants.MarketwatchConstants.URL_DELETE_ARBITRAGE_MARKET_WATCH_TOKENS
@@ -112,7 +112,7 @@ Partial Public Class frmMultiLegMW
                     Dim arrValue() As String
                     arrMessage = arrMessages.ToArray(GetType(String))
                     arrValue = arrValues.ToArray(GetType(String))
-                    Dim strResponse As String = BroadcastMessage(strURL, arrMessage, arrValue, False, Nothing, False, Constants.EMPTY_STRING)
+                    Dim strResponse As String = BroadcastMessage(strURL, arrMessage, arrValue, False, Nothing, False, Constants.General.EMPTY_STRING)
                     ' This local shadows the field of the same name. The delete reply therefore
                     ' never replaces the record set that setColumns, setPrivateVariables and
                     ' GetKeys read.
@@ -137,7 +137,7 @@ Partial Public Class frmMultiLegMW
                         End If
 
                         If _strParams Is Nothing Then
-                            _strParams = Constants.EMPTY_STRING
+                            _strParams = Constants.General.EMPTY_STRING
                         End If
 
                         Dim strBroadcastMsg As String
@@ -172,10 +172,10 @@ Partial Public Class frmMultiLegMW
             Dim intRowCount As Integer = mainWindow.dataGridViewInVM.SelectedItems.Count
             If lLegCount = 1 Then
                 For i As Int16 = 0 To intRowCount - 1
-                    objstrWholeParam.Append((mainWindow.dataGridViewInVM.SelectedItems.Item(i).Token0 + Constants.FS))
-                    objstrWholeParam.Append(mainWindow.dataGridViewInVM.SelectedItems.Item(i).Exchange0 + Constants.FS)
+                    objstrWholeParam.Append((mainWindow.dataGridViewInVM.SelectedItems.Item(i).Token0 + Constants.General.FS))
+                    objstrWholeParam.Append(mainWindow.dataGridViewInVM.SelectedItems.Item(i).Exchange0 + Constants.General.FS)
                     objstrWholeParam.Append(mainWindow.dataGridViewInVM.SelectedItems.Item(i).Market0)
-                    objstrWholeParam.Append(Constants.RS)
+                    objstrWholeParam.Append(Constants.General.RS)
                 Next
             Else
                 For i As Int16 = 0 To intRowCount - 1
@@ -193,10 +193,10 @@ Partial Public Class frmMultiLegMW
                         Dim pexchange0 As System.Reflection.PropertyInfo = selectedModelType.GetProperty(fn.EXC + (j Mod lLegCount).ToString)
                         Dim pmarket0 As System.Reflection.PropertyInfo = selectedModelType.GetProperty(fn.MKT + (j Mod lLegCount).ToString)
 
-                        objstrWholeParam.Append((ptoken0.GetValue(selectedModel).ToString & Constants.FS))
-                        objstrWholeParam.Append((pexchange0.GetValue(selectedModel).ToString & Constants.FS))
+                        objstrWholeParam.Append((ptoken0.GetValue(selectedModel).ToString & Constants.General.FS))
+                        objstrWholeParam.Append((pexchange0.GetValue(selectedModel).ToString & Constants.General.FS))
                         objstrWholeParam.Append(pmarket0.GetValue(selectedModel).ToString)
-                        objstrWholeParam.Append(Constants.RS)
+                        objstrWholeParam.Append(Constants.General.RS)
                     Next
                 Next
             End If
@@ -209,7 +209,7 @@ Partial Public Class frmMultiLegMW
 
         Catch ex As Exception
         End Try
-        Return Constants.EMPTY_STRING
+        Return Constants.General.EMPTY_STRING
     End Function
 
 #End Region
@@ -350,7 +350,7 @@ Partial Public Class frmMultiLegMW
         Dim strKey As String
         strKey = GetKeys()
         If strKey Is Nothing Then
-            strKey = Constants.EMPTY_STRING
+            strKey = Constants.General.EMPTY_STRING
         End If
         Dim _connparams As Utilities.UtilitiesHelper.UtilityConnParameters = mainApp.ConnParams
         Dim strBroadcastMsg As String
@@ -373,17 +373,17 @@ Partial Public Class frmMultiLegMW
                 ' between fields and RS after each key.
                 Dim count As Integer = CInt(objRecordHelper.getField(0, 2))
                 For ctr As Integer = 1 To count
-                    objstrWholeParam.Append(objRecordHelper.getField(ctr, 4) & Constants.FS)
-                    objstrWholeParam.Append(objRecordHelper.getField(ctr, 2) & Constants.FS)
-                    objstrWholeParam.Append(objRecordHelper.getField(ctr, 3) & Constants.RS)
+                    objstrWholeParam.Append(objRecordHelper.getField(ctr, 4) & Constants.General.FS)
+                    objstrWholeParam.Append(objRecordHelper.getField(ctr, 2) & Constants.General.FS)
+                    objstrWholeParam.Append(objRecordHelper.getField(ctr, 3) & Constants.General.RS)
                 Next
             Else
                 Dim start As Integer = CInt(objRecordHelper.getField(2, 2)) + 4
                 Dim [stop] As Integer = CInt(objRecordHelper.getField(2, 2)) + 3 + CInt(objRecordHelper.getField((CInt(objRecordHelper.getField(2, 2)) + 3), 2))
                 For ctr As Integer = start To [stop]
-                    objstrWholeParam.Append(objRecordHelper.getField(ctr, 4) & Constants.FS)
-                    objstrWholeParam.Append(objRecordHelper.getField(ctr, 2) & Constants.FS)
-                    objstrWholeParam.Append(objRecordHelper.getField(ctr, 3) & Constants.RS)
+                    objstrWholeParam.Append(objRecordHelper.getField(ctr, 4) & Constants.General.FS)
+                    objstrWholeParam.Append(objRecordHelper.getField(ctr, 2) & Constants.General.FS)
+                    objstrWholeParam.Append(objRecordHelper.getField(ctr, 3) & Constants.General.RS)
                 Next
             End If
 
@@ -397,7 +397,7 @@ Partial Public Class frmMultiLegMW
         Catch ex As Exception
             Logger.WriteLog(userMessages.errorKeyVal + ex.StackTrace + ex.Message)
         End Try
-        Return Constants.EMPTY_STRING
+        Return Constants.General.EMPTY_STRING
     End Function
 
     'FOR TOUCH-LINE
@@ -408,7 +408,7 @@ Partial Public Class frmMultiLegMW
         Dim strKey As String
         strKey = GetKeysFromGrid()
         If strKey Is Nothing Then
-            strKey = Constants.EMPTY_STRING
+            strKey = Constants.General.EMPTY_STRING
         End If
         Dim _connparams As Utilities.UtilitiesHelper.UtilityConnParameters = mainApp.ConnParams
         Dim strBroadcastMsg As String
@@ -431,10 +431,10 @@ Partial Public Class frmMultiLegMW
             ' maps both exchange and market through ExchangeMapping.
             If lLegCount = 1 Then
                 For i As Int32 = 0 To mainApp.objTouchlineForm.mainWindow.objMKtWatchVM.ObjTouchlineDataCollection.Count - 1
-                    objstrWholeParam.Append(mainApp.objTouchlineForm.mainWindow.objMKtWatchVM.ObjTouchlineDataCollection(i).MWRFToken0 & Constants.FS)
-                    objstrWholeParam.Append(mainApp.objTouchlineForm.mainWindow.objMKtWatchVM.ObjTouchlineDataCollection(i).MWRFExchange0 & Constants.FS)
+                    objstrWholeParam.Append(mainApp.objTouchlineForm.mainWindow.objMKtWatchVM.ObjTouchlineDataCollection(i).MWRFToken0 & Constants.General.FS)
+                    objstrWholeParam.Append(mainApp.objTouchlineForm.mainWindow.objMKtWatchVM.ObjTouchlineDataCollection(i).MWRFExchange0 & Constants.General.FS)
                     objstrWholeParam.Append(mainApp.ExchangeMapping.GetMarketId(mainApp.objTouchlineForm.mainWindow.objMKtWatchVM.ObjTouchlineDataCollection(i).Market0))
-                    objstrWholeParam.Append(Constants.RS)
+                    objstrWholeParam.Append(Constants.General.RS)
                 Next
             Else
                 For i As Int32 = 0 To mainApp.objTouchlineForm.mainWindow.objMKtWatchVM.ObjTouchlineDataCollection.Count - 1
@@ -448,10 +448,10 @@ Partial Public Class frmMultiLegMW
                         Dim pexchange0 As System.Reflection.PropertyInfo = selectedModelType.GetProperty(fn.EXC + j.ToString)
                         Dim pmarket0 As System.Reflection.PropertyInfo = selectedModelType.GetProperty(fn.MKT + j.ToString)
 
-                        objstrWholeParam.Append((ptoken0.GetValue(selectedModel).ToString & Constants.FS))
-                        objstrWholeParam.Append((mainApp.ExchangeMapping.GetExchangeId(pexchange0.GetValue(selectedModel).ToString) & Constants.FS))
+                        objstrWholeParam.Append((ptoken0.GetValue(selectedModel).ToString & Constants.General.FS))
+                        objstrWholeParam.Append((mainApp.ExchangeMapping.GetExchangeId(pexchange0.GetValue(selectedModel).ToString) & Constants.General.FS))
                         objstrWholeParam.Append(mainApp.ExchangeMapping.GetMarketId(pmarket0.GetValue(selectedModel).ToString))
-                        objstrWholeParam.Append(Constants.RS)
+                        objstrWholeParam.Append(Constants.General.RS)
                     Next
                 Next
             End If
@@ -465,7 +465,7 @@ Partial Public Class frmMultiLegMW
         Catch ex As Exception
             Logger.WriteLog(userMessages.errorKeyVal + ex.StackTrace + ex.Message)
         End Try
-        Return Constants.EMPTY_STRING
+        Return Constants.General.EMPTY_STRING
     End Function
 
 
@@ -476,10 +476,10 @@ Partial Public Class frmMultiLegMW
     Public Function getCurrentKeys() As String()
         Dim arrKeys(1) As String
         Dim selectedModel As CommonFrontEnd.Model.MarketWatchModel = CType(mainWindow.dataGridViewInVM.SelectedItem, CommonFrontEnd.Model.MarketWatchModel)
-        Dim strKey As String = Constants.EMPTY_STRING
+        Dim strKey As String = Constants.General.EMPTY_STRING
         If lLegCount = 1 Then
             If mainWindow.objMKtWatchVM.dataGrid.SelectedItem IsNot Nothing AndAlso selectedModel.Token0 IsNot Nothing Then
-                strKey = selectedModel.Token0 & Constants.FS & mainApp.ExchangeMapping.GetExchangeId(selectedModel.Exchange0) & Constants.FS & mainApp.ExchangeMapping.GetMarketId(selectedModel.Market0)
+                strKey = selectedModel.Token0 & Constants.General.FS & mainApp.ExchangeMapping.GetExchangeId(selectedModel.Exchange0) & Constants.General.FS & mainApp.ExchangeMapping.GetMarketId(selectedModel.Market0)
             End If
         Else
             If mainWindow.objMKtWatchVM.dataGrid.SelectedItem IsNot Nothing Then
@@ -488,12 +488,12 @@ Partial Public Class frmMultiLegMW
                     Dim ptoken0 As System.Reflection.PropertyInfo = selectedModelType.GetProperty(fn.ACT + i.ToString)
                     Dim pexchange0 As System.Reflection.PropertyInfo = selectedModelType.GetProperty(fn.EXC + i.ToString)
                     Dim pmarket0 As System.Reflection.PropertyInfo = selectedModelType.GetProperty(fn.MKT + i.ToString)
-                    strKey = strKey & ptoken0.GetValue(selectedModel).ToString & Constants.FS & mainApp.ExchangeMapping.GetExchangeId(pexchange0.GetValue(selectedModel).ToString) & Constants.FS & mainApp.ExchangeMapping.GetMarketId(pmarket0.GetValue(selectedModel).ToString) & Constants.RS
+                    strKey = strKey & ptoken0.GetValue(selectedModel).ToString & Constants.General.FS & mainApp.ExchangeMapping.GetExchangeId(pexchange0.GetValue(selectedModel).ToString) & Constants.General.FS & mainApp.ExchangeMapping.GetMarketId(pmarket0.GetValue(selectedModel).ToString) & Constants.General.RS
                 Next
             End If
         End If
         arrKeys(0) = strKey
-        If strKey = Constants.EMPTY_STRING Then
+        If strKey = Constants.General.EMPTY_STRING Then
             arrKeys(0) = Nothing
         End If
         Return arrKeys
@@ -542,7 +542,7 @@ Partial Public Class frmMultiLegMW
 
     Public Sub SendSetColumnsMsg()
         Dim strSetColumnsMsg As String
-        Dim strMsgStructure As String = Constants.EMPTY_STRING
+        Dim strMsgStructure As String = Constants.General.EMPTY_STRING
         Try
             Dim objMessageConverter As New MessageConverter()
             strMsgStructure = objMessageConverter.GetNewMessageStructure()

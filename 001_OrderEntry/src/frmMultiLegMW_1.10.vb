@@ -48,7 +48,7 @@ Partial Public Class frmMultiLegMW_1
             ' selected and nothing is sent.
             If Not e AndAlso CDbl(mMwHelper.MaxLegs) = 1 Then
                 If mobjSearchedScript IsNot Nothing AndAlso mMwHelper.MW_Datahash.Contains(mobjSearchedScript.Id & KEY_SEPARATOR & mobjSearchedScript.ExchangeId & KEY_SEPARATOR & mobjSearchedScript.MarketId) Then
-                    MessageBox.Show(Constants.SCRIP_ALREADY_SELECTED1 & mobjSearchedScript.Symbol & Constants.SCRIP_ALREADY_SELECTED2 & gobjExchangeHelper.GetExchangeString(mobjSearchedScript.ExchangeId.ToString) & Constants.SCRIP_ALREADY_SELECTED3, gloginID, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    MessageBox.Show(Constants.General.SCRIP_ALREADY_SELECTED1 & mobjSearchedScript.Symbol & Constants.General.SCRIP_ALREADY_SELECTED2 & gobjExchangeHelper.GetExchangeString(mobjSearchedScript.ExchangeId.ToString) & Constants.General.SCRIP_ALREADY_SELECTED3, gloginID, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Dim rowIndex As Integer = moListView.GetRowPositionOfKey(mobjSearchedScript.Token & KEY_SEPARATOR & mobjSearchedScript.ExchangeId & KEY_SEPARATOR & mobjSearchedScript.MarketId, 1)
                     moListView.OnItemClicked(rowIndex, moListView.CurCol)
                     Return False
@@ -74,14 +74,14 @@ Partial Public Class frmMultiLegMW_1
                 ALcolAttributeValue.Add(String.Empty)
                 ALcolAttributes.Add(String.Empty)
                 ALcolAttributeValue.Add(String.Empty)
-                sMsg = AppGlobals.NewMessageStructure(Constants.ADD_ITEM_MSG_NAME, CType(ALcolAttributes.ToArray(GetType(String)), String()), CType(ALcolAttributeValue.ToArray(GetType(String)), String()), False, Nothing, False, String.Empty)
+                sMsg = AppGlobals.NewMessageStructure(Constants.General.ADD_ITEM_MSG_NAME, CType(ALcolAttributes.ToArray(GetType(String)), String()), CType(ALcolAttributeValue.ToArray(GetType(String)), String()), False, Nothing, False, String.Empty)
             End If
 
             ' The row is sent only when the first field of the reply record equals SUCCESS_FLAG.
             ' Any other result returns False without sending.
             If sMsg Is Nothing = False Then
                 Dim objIntRecordHelper As New RecordHelper(sMsg)
-                If objIntRecordHelper.getField(0, 0) = Constants.SUCCESS_FLAG Then
+                If objIntRecordHelper.getField(0, 0) = Constants.General.SUCCESS_FLAG Then
                     CreateSendString(sMsg)
                     Return True
                 Else
@@ -572,7 +572,7 @@ Partial Public Class frmMultiLegMW_1
 
     Private Sub UpdateWorkSpace()
         ' Every workspace process with an empty main window title is terminated immediately.
-        Dim strProcess() As Process = Process.GetProcessesByName(Constants.WORKSPACE)
+        Dim strProcess() As Process = Process.GetProcessesByName(Constants.General.WORKSPACE)
         For Each oImt As Process In strProcess
             If oImt.MainWindowTitle = String.Empty Then
                 oImt.Kill()

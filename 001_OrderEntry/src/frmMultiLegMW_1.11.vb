@@ -93,25 +93,25 @@ Partial Public Class frmMultiLegMW_1
     End Sub
     Private Sub setOrderValue()
         ' Exchange, segment and market are sent as "0", while the other filters use
-        ' Constants.VIEW_ALL.
+        ' Constants.General.VIEW_ALL.
         orderColumnValues(0) = CStr(0)
         orderColumnValues(1) = CStr(0)
-        orderColumnValues(2) = Constants.VIEW_ALL
-        orderColumnValues(15) = Constants.VIEW_ALL
+        orderColumnValues(2) = Constants.General.VIEW_ALL
+        orderColumnValues(15) = Constants.General.VIEW_ALL
         orderColumnValues(3) = CStr(0)
-        orderColumnValues(4) = Constants.VIEW_ALL
-        orderColumnValues(5) = Constants.VIEW_ALL
-        orderColumnValues(6) = Constants.VIEW_ALL
-        orderColumnValues(7) = Constants.VIEW_ALL
-        orderColumnValues(8) = Constants.VIEW_ALL
-        orderColumnValues(9) = Constants.VIEW_ALL
-        orderColumnValues(10) = Constants.VIEW_ALL
-        orderColumnValues(11) = Constants.VIEW_ALL
-        orderColumnValues(12) = Constants.VIEW_ALL
-        orderColumnValues(13) = Constants.VIEW_ALL
-        orderColumnValues(14) = Constants.VIEW_ALL
-        orderColumnValues(16) = Constants.VIEW_ALL
-        orderColumnValues(17) = Constants.VIEW_ALL
+        orderColumnValues(4) = Constants.General.VIEW_ALL
+        orderColumnValues(5) = Constants.General.VIEW_ALL
+        orderColumnValues(6) = Constants.General.VIEW_ALL
+        orderColumnValues(7) = Constants.General.VIEW_ALL
+        orderColumnValues(8) = Constants.General.VIEW_ALL
+        orderColumnValues(9) = Constants.General.VIEW_ALL
+        orderColumnValues(10) = Constants.General.VIEW_ALL
+        orderColumnValues(11) = Constants.General.VIEW_ALL
+        orderColumnValues(12) = Constants.General.VIEW_ALL
+        orderColumnValues(13) = Constants.General.VIEW_ALL
+        orderColumnValues(14) = Constants.General.VIEW_ALL
+        orderColumnValues(16) = Constants.General.VIEW_ALL
+        orderColumnValues(17) = Constants.General.VIEW_ALL
         ' The last two values are the same strings as their column names, not VIEW_ALL.
         orderColumnValues(18) = "OpTimeTicks"
         orderColumnValues(19) = "SystemTime"
@@ -179,27 +179,27 @@ Partial Public Class frmMultiLegMW_1
     Private Sub setTradeValue()
         tradeColumnValues(0) = CStr(0)
         tradeColumnValues(1) = CStr(0)
-        tradeColumnValues(14) = Constants.VIEW_ALL
-        tradeColumnValues(2) = Constants.VIEW_ALL
-        tradeColumnValues(4) = Constants.VIEW_ALL
+        tradeColumnValues(14) = Constants.General.VIEW_ALL
+        tradeColumnValues(2) = Constants.General.VIEW_ALL
+        tradeColumnValues(4) = Constants.General.VIEW_ALL
         ' Market is sent as "0" like exchange and segment, even though it is assigned after
         ' series.
         tradeColumnValues(3) = CStr(0)
-        tradeColumnValues(5) = Constants.VIEW_ALL
-        tradeColumnValues(6) = Constants.VIEW_ALL
-        tradeColumnValues(7) = Constants.VIEW_ALL
-        tradeColumnValues(8) = Constants.VIEW_ALL
-        tradeColumnValues(9) = Constants.VIEW_ALL
-        tradeColumnValues(10) = Constants.VIEW_ALL
-        tradeColumnValues(11) = Constants.VIEW_ALL
-        tradeColumnValues(12) = Constants.VIEW_ALL
-        tradeColumnValues(13) = Constants.VIEW_ALL
-        tradeColumnValues(15) = Constants.VIEW_ALL
-        tradeColumnValues(16) = Constants.VIEW_ALL
-        tradeColumnValues(17) = Constants.VIEW_ALL
-        tradeColumnValues(18) = Constants.VIEW_ALL
-        tradeColumnValues(19) = Constants.VIEW_ALL
-        tradeColumnValues(20) = Constants.VIEW_ALL
+        tradeColumnValues(5) = Constants.General.VIEW_ALL
+        tradeColumnValues(6) = Constants.General.VIEW_ALL
+        tradeColumnValues(7) = Constants.General.VIEW_ALL
+        tradeColumnValues(8) = Constants.General.VIEW_ALL
+        tradeColumnValues(9) = Constants.General.VIEW_ALL
+        tradeColumnValues(10) = Constants.General.VIEW_ALL
+        tradeColumnValues(11) = Constants.General.VIEW_ALL
+        tradeColumnValues(12) = Constants.General.VIEW_ALL
+        tradeColumnValues(13) = Constants.General.VIEW_ALL
+        tradeColumnValues(15) = Constants.General.VIEW_ALL
+        tradeColumnValues(16) = Constants.General.VIEW_ALL
+        tradeColumnValues(17) = Constants.General.VIEW_ALL
+        tradeColumnValues(18) = Constants.General.VIEW_ALL
+        tradeColumnValues(19) = Constants.General.VIEW_ALL
+        tradeColumnValues(20) = Constants.General.VIEW_ALL
 
     End Sub
 #End Region
@@ -268,21 +268,21 @@ Partial Public Class frmMultiLegMW_1
         netPositionColumnValues(1) = "-1"
         netPositionColumnValues(2) = "-1"
 
-        netPositionColumnValues(11) = Constants.VIEW_ALL
-        netPositionColumnValues(3) = Constants.VIEW_ALL
-        netPositionColumnValues(4) = Constants.VIEW_ALL
-        netPositionColumnValues(5) = Constants.VIEW_ALL
-        netPositionColumnValues(6) = Constants.VIEW_ALL
-        netPositionColumnValues(7) = Constants.VIEW_ALL
+        netPositionColumnValues(11) = Constants.General.VIEW_ALL
+        netPositionColumnValues(3) = Constants.General.VIEW_ALL
+        netPositionColumnValues(4) = Constants.General.VIEW_ALL
+        netPositionColumnValues(5) = Constants.General.VIEW_ALL
+        netPositionColumnValues(6) = Constants.General.VIEW_ALL
+        netPositionColumnValues(7) = Constants.General.VIEW_ALL
         netPositionColumnValues(8) = GlobalTCPModules.UserLoginId
         netPositionColumnValues(9) = "ALL"
         netPositionColumnValues(10) = "-1"
         ' Asks for net rows only; group, number and identifier use the literal "ALL" instead of
-        ' Constants.VIEW_ALL.
+        ' Constants.General.VIEW_ALL.
         netPositionColumnValues(12) = "NET"
         netPositionColumnValues(13) = "ALL"
         netPositionColumnValues(14) = "ALL"
-        netPositionColumnValues(15) = Constants.VIEW_ALL
+        netPositionColumnValues(15) = Constants.General.VIEW_ALL
 
     End Sub
 #End Region
@@ -318,15 +318,15 @@ Partial Public Class frmMultiLegMW_1
         ' Keys come back as one "~"-separated string. Nothing is treated as VIEW_ALL, which means
         ' there is nothing to unsubscribe.
         m_sListenerKeys = GetListenerManager().GetKeys(-1, -1)
-        If m_sListenerKeys Is Nothing Then m_sListenerKeys = Constants.VIEW_ALL
+        If m_sListenerKeys Is Nothing Then m_sListenerKeys = Constants.General.VIEW_ALL
 
-        If m_sListenerKeys <> Constants.VIEW_ALL Then
+        If m_sListenerKeys <> Constants.General.VIEW_ALL Then
             Dim listnerkeysplit() As String
             Dim num As Integer
             Dim unsubsriberequeststring As String
             listnerkeysplit = m_sListenerKeys.Split(New Char() {"~"c})
             For num = 0 To listnerkeysplit.Length - 1
-                unsubsriberequeststring = Constants.VIEW_ALL
+                unsubsriberequeststring = Constants.General.VIEW_ALL
                 ' Each key becomes an info request, which is then wrapped as a modify request with
                 ' the DONT_CARE flag and True before it is cleared.
                 unsubsriberequeststring = ConInfo.GetInfoRequestString(listnerkeysplit(num))

@@ -103,7 +103,9 @@ Partial Class frmMultiLegMW_1
 
     Friend Const DEPTH_REQUEST_MSG As String = "DEPTH_REQUEST_MSG"
 
-    Friend DerivedTradeBean As Object
+    Friend NotInheritable Class DerivedTradeBean
+        Public Const f_Number As String = "f_Number"
+    End Class
 
     Friend Sub DisplayMarketStatistics(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing, Optional ByVal p4 As Object = Nothing, Optional ByVal p5 As Object = Nothing, Optional ByVal p6 As Object = Nothing, Optional ByVal p7 As Object = Nothing, Optional ByVal p8 As Object = Nothing, Optional ByVal p9 As Object = Nothing, Optional ByVal p10 As Object = Nothing, Optional ByVal p11 As Object = Nothing, Optional ByVal p12 As Object = Nothing)
     End Sub
@@ -121,10 +123,12 @@ Partial Class frmMultiLegMW_1
         Public Const SAVE_FILE_PROPERTY As String = "SAVE_FILE_PROPERTY"
         Public Const SAVE_LAYOUT_FILE As String = "SAVE_LAYOUT_FILE"
         Public Const SAVE_TOKEN As String = "SAVE_TOKEN"
-        Public Const _WARNING_MSG_142 As String = "_WARNING_MSG_142"
+        Public Shared _WARNING_MSG_142 As Object
     End Class
 
-    Friend ExceptionMessages As Object
+    Friend NotInheritable Class ExceptionMessages
+        Public Shared frmAURTS_ExceptionMessage_48 As Object
+    End Class
 
     ''' <summary>The exchange and market tables of the user.</summary>
     Private ReadOnly Property ExchangeMaster As Utilities.UtilitiesHelper.UtilityEMS
@@ -440,12 +444,12 @@ Partial Class frmMultiLegMW_1
     End Sub
 
     Friend NotInheritable Class LoginValues
-        Public Const MDIParent As String = "MDIParent"
+        Public Shared MDIParent As Object
     End Class
 
     Friend NotInheritable Class MainApplication
         Public Const ApplicationName As String = "ApplicationName"
-        Public Const ApplicationTaskManager As String = "ApplicationTaskManager"
+        Public Shared ApplicationTaskManager As Object
     End Class
 
     Friend Const MARKET_DEPTH_SELECTION_ERROR_MESSAGE As String = "MARKET_DEPTH_SELECTION_ERROR_MESSAGE"
@@ -482,7 +486,7 @@ Partial Class frmMultiLegMW_1
 
     Friend mnAddPositionFlag As Integer
 
-    Friend mnuHeader As Object
+    Friend WithEvents mnuHeader As New GUI.cmpTextbox
 
     Friend mobjContFact As Object
 
@@ -492,7 +496,7 @@ Partial Class frmMultiLegMW_1
 
     Friend moListView As Object
 
-    Friend mPnlShowQuoteDetails As Object
+    Friend WithEvents mPnlShowQuoteDetails As New GUI.cmpTextbox
 
     Friend Const MSG61_HEADER_INDICATOR As String = "MSG61_HEADER_INDICATOR"
 
@@ -544,7 +548,10 @@ Partial Class frmMultiLegMW_1
 
     Friend Const MySettings As String = "MySettings"
 
-    Friend NetPositionBean As Object
+    Friend NotInheritable Class NetPositionBean
+        Public Const f_BookType As String = "f_BookType"
+        Public Const f_UniqueIdentifier As String = "f_UniqueIdentifier"
+    End Class
 
     Friend Const NK_MARKETWATCH_ID As String = "NK_MARKETWATCH_ID"
 
@@ -635,7 +642,9 @@ Partial Class frmMultiLegMW_1
 
     Friend Const SET_COLUMNS_MSG_NAME As String = "SET_COLUMNS_MSG_NAME"
 
-    Friend Const SetMessage As String = "SetMessage"
+    Friend Function SetMessage(Optional ByVal p1 As Object = Nothing) As Object
+        Return Nothing
+    End Function
 
     Friend SFE As Object
 
@@ -687,27 +696,27 @@ Partial Class frmMultiLegMW_1
 
     Friend Const SUCCESS_MESSAGE_TITLE As String = "SUCCESS_MESSAGE_TITLE"
 
-    Friend tlsHeaderAVG As Object
+    Friend WithEvents tlsHeaderAVG As New GUI.cmpTextbox
 
-    Friend tlsHeaderBUY As Object
+    Friend WithEvents tlsHeaderBUY As New GUI.cmpTextbox
 
-    Friend tlsHeaderCANCEL As Object
+    Friend WithEvents tlsHeaderCANCEL As New GUI.cmpTextbox
 
-    Friend tlsHeaderClose As Object
+    Friend WithEvents tlsHeaderClose As New GUI.cmpTextbox
 
-    Friend tlsHeaderCustom As Object
+    Friend WithEvents tlsHeaderCustom As New GUI.cmpTextbox
 
-    Friend tlsHeaderDEPTH As Object
+    Friend WithEvents tlsHeaderDEPTH As New GUI.cmpTextbox
 
-    Friend tlsHeaderLTQ As Object
+    Friend WithEvents tlsHeaderLTQ As New GUI.cmpTextbox
 
-    Friend tlsHeaderModify As Object
+    Friend WithEvents tlsHeaderModify As New GUI.cmpTextbox
 
-    Friend tlsHeaderOI As Object
+    Friend WithEvents tlsHeaderOI As New GUI.cmpTextbox
 
-    Friend tlsHeaderSELL As Object
+    Friend WithEvents tlsHeaderSELL As New GUI.cmpTextbox
 
-    Friend tlsHeaderSETTINGS As Object
+    Friend WithEvents tlsHeaderSETTINGS As New GUI.cmpTextbox
 
     Friend NotInheritable Class TokenDetails
         Public Const BUY As String = "BUY"
@@ -725,7 +734,7 @@ Partial Class frmMultiLegMW_1
         Public Const TOKEN As String = "TOKEN"
     End Class
 
-    Friend tsHeaderDisplay As Object
+    Friend WithEvents tsHeaderDisplay As New GUI.cmpTextbox
 
     Friend UDT As Object
 

@@ -13,7 +13,7 @@ Partial Class frmMultiLegMW
 
     Friend AddRowToGrid As Object() = New Object(99) {}
 
-    Friend AddScrip As Object
+    Friend WithEvents AddScrip As New GUI.cmpTextbox
 
     Friend Const APPLICATION_FORMULA_COL As String = "APPLICATION_FORMULA_COL"
 
@@ -55,7 +55,7 @@ Partial Class frmMultiLegMW
 
     Friend Const BEST_OFFER_STRING As String = "BEST_OFFER_STRING"
 
-    Friend bindLinkedBcAssinments As Object
+    Friend bindLinkedBcAssinments As Object() = New Object(99) {}
 
     Friend blnMultiLegSearchPreviousKeyPressed As Boolean
 
@@ -147,14 +147,12 @@ Partial Class frmMultiLegMW
     Friend Sub dataGridViewin_CellMouseDoubleClick(ByVal sender As Object, ByVal e As EventArgs)
     End Sub
 
-    Friend Sub dataGridViewin_ColumnMoved(ByVal sender As Object, ByVal e As EventArgs)
-    End Sub
+    Friend dataGridViewin_ColumnMoved As Object
 
     Friend Sub dataGridViewin_ColumnWidthChanged(ByVal sender As Object, ByVal e As EventArgs)
     End Sub
 
-    Friend Sub dataGridViewin_KeyDown(ByVal sender As Object, ByVal e As EventArgs)
-    End Sub
+    Friend dataGridViewin_KeyDown As Object
 
     Friend Sub dataGridViewin_LayoutUpdated(ByVal sender As Object, ByVal e As EventArgs)
     End Sub
@@ -162,7 +160,7 @@ Partial Class frmMultiLegMW
     Friend Sub DeleteMethod()
     End Sub
 
-    Friend dgRestoreWindow As Object
+    Friend WithEvents dgRestoreWindow As New GUI.cmpTextbox
 
     Friend Const DIRECTION As String = "DIRECTION"
 
@@ -291,7 +289,9 @@ Partial Class frmMultiLegMW
         Return Nothing
     End Function
 
-    Friend Const GetID As String = "GetID"
+    Friend Function GetID() As Object
+        Return Nothing
+    End Function
 
     Friend Function GetMarketWatchKey() As Object
         Return Nothing
@@ -333,7 +333,21 @@ Partial Class frmMultiLegMW
 
     Friend gintTouchLineToken As Integer
 
-    Friend Const [Global] As String = "Global"
+    Friend NotInheritable Class [Global]
+        Public Const ApplicationTitle As String = "ApplicationTitle"
+        Public Shared CStreamerDepthMap As Object
+        Public Shared Connection As Object
+        Public Shared ExchangeManamagerObj As Object
+        Public Shared FOContractManagerObject As Object
+        Public Shared LocalDbCollection As Object
+        Public Const MaxRowCount As String = "MaxRowCount"
+        Public Const MultiLegMW As String = "MultiLegMW"
+        Public Const RES_ASK_VIEWPRICE As String = "RES_ASK_VIEWPRICE"
+        Public Const RES_BID_VIEWPRICE As String = "RES_BID_VIEWPRICE"
+        Public Shared SQLITEConnection As Object
+        Public Shared mobjResMgr As Object
+        Public Shared pblnIsFOEnabled As Object
+    End Class
 
     Friend Const GLOBAL_MAX_SCRIPS As String = "GLOBAL_MAX_SCRIPS"
 
@@ -341,7 +355,7 @@ Partial Class frmMultiLegMW
 
     Friend gMyUserSetting As Object
 
-    Friend gobjAddScripMW As Object
+    Friend WithEvents gobjAddScripMW As New GUI.cmpTextbox
 
     Friend gobjCurrentMarketWatch As Object
 
@@ -476,7 +490,9 @@ Partial Class frmMultiLegMW
 
     Friend mainApp As Object
 
-    Friend MarketWatchVM As Object
+    Friend NotInheritable Class MarketWatchVM
+        Public Shared hasMarketWatchChanged As Object
+    End Class
 
     Friend NotInheritable Class MasterConstants
         Public Const MKT_DER_FUT_TOK_INST_TYPE As String = "MKT_DER_FUT_TOK_INST_TYPE"
@@ -499,7 +515,13 @@ Partial Class frmMultiLegMW
 
     Friend Const MessageHeader As String = "MessageHeader"
 
-    Friend Messages As Object
+    Friend NotInheritable Class Messages
+        Public Shared strDetailsNotAvailable As Object
+        Public Shared strMarketSelection As Object
+        Public Shared strMultiLegExportNotAllowed As Object
+        Public Shared strOnlyOptionTrading As Object
+        Public Shared strSLBMWMessage As Object
+    End Class
 
     Friend mFOMultiMktWatches As Object() = New Object(99) {}
 
@@ -713,7 +735,7 @@ Partial Class frmMultiLegMW
     Friend Sub RefreshData_Elapsed(ByVal sender As Object, ByVal e As EventArgs)
     End Sub
 
-    Friend Const RefreshMarketWatch As String = "RefreshMarketWatch"
+    Friend RefreshMarketWatch As Object() = New Object(99) {}
 
     Friend Const REQUEST_NAME_MT002 As String = "REQUEST_NAME_MT002"
 
@@ -760,13 +782,17 @@ Partial Class frmMultiLegMW
     Friend Sub SendBroadcastOverSocket(Optional ByVal p1 As Object = Nothing)
     End Sub
 
-    Friend Const SendCloseBroadcastMsg As String = "SendCloseBroadcastMsg"
+    Friend Function SendCloseBroadcastMsg(Optional ByVal p1 As Object = Nothing) As Object
+        Return Nothing
+    End Function
 
     Friend Function SendData(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing, Optional ByVal p4 As Object = Nothing, Optional ByVal p5 As Object = Nothing, Optional ByVal p6 As Object = Nothing, Optional ByVal p7 As Object = Nothing) As Object
         Return Nothing
     End Function
 
-    Friend Const SendInfoOnRowAdd As String = "SendInfoOnRowAdd"
+    Friend Function SendInfoOnRowAdd(Optional ByVal p1 As Object = Nothing) As Object
+        Return Nothing
+    End Function
 
     Friend Function SendRequestToMWT002(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing, Optional ByVal p4 As Object = Nothing, Optional ByVal p5 As Object = Nothing, Optional ByVal p6 As Object = Nothing, Optional ByVal p7 As Object = Nothing) As Object
         Return Nothing

@@ -8,14 +8,14 @@ Partial Class frmMultilegOrderEntryPanel
     Friend _selectedTradingExchange As Object
 
     Friend NotInheritable Class AppCommon
-        Public Const Globals As String = "Globals"
+        Public Shared Globals As Object
     End Class
 
     Friend Const BLANK_SPACE As String = ""
 
     Friend btnaccgrp As Object
 
-    Friend btnbrowse As Object
+    Friend WithEvents btnbrowse As New GUI.cmpTextbox
 
     Friend Sub btnbrowse_Click_WhenSelectFromWatch(ByVal sender As Object, ByVal e As EventArgs)
     End Sub
@@ -23,7 +23,7 @@ Partial Class frmMultilegOrderEntryPanel
     Friend Sub btnbrowse_Click_WhenSelectFromWatchCash(ByVal sender As Object, ByVal e As EventArgs)
     End Sub
 
-    Friend WithEvents btnSubmit_Click As New GUI.cmpButton
+    Friend btnSubmit_Click As Object() = New Object(99) {}
 
     Friend Const CASH_FLOW_FORMAT As String = "CASH_FLOW_FORMAT"
 
@@ -44,7 +44,7 @@ Partial Class frmMultilegOrderEntryPanel
     Friend Sub CloseForm()
     End Sub
 
-    Friend cmbacct As Object
+    Friend WithEvents cmbacct As New LoginBackOfficeIdControl.BackOffice
 
     Friend WithEvents cmbAccType As New GUI.cmpCombobox
 
@@ -72,32 +72,36 @@ Partial Class frmMultilegOrderEntryPanel
 
     Friend WithEvents cmbRiskManagement As New GUI.cmpCombobox
 
-    Friend cmbseri As Object
+    Friend WithEvents cmbseri As New GUI.cmpTextbox
 
     Friend WithEvents cmbSubUserId As New LoginBackOfficeIdControl.BackOffice
 
     Friend Sub cmdpro_Click(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
     End Sub
 
-    Friend CmpFormH As Object
+    Friend NotInheritable Class CmpFormH
+        Public Const CurrentUser As String = "CurrentUser"
+        Public Shared intSelectedUserToken As Object
+        Public Shared objExchangeFactory As Object
+    End Class
 
-    Friend ctrlbuyside As Object
+    Friend WithEvents ctrlbuyside As New LoginBackOfficeIdControl.BackOffice
 
     Friend NotInheritable Class CurrentUser
         Public Const HasSubUsers As String = "HasSubUsers"
         Public Const UserType As String = "UserType"
     End Class
 
-    Friend Const DrpEx As String = "DrpEx"
+    Friend WithEvents DrpEx As New GUI.cmpTextbox
 
-    Friend Const DrpExchange As String = "DrpExchange"
+    Friend WithEvents DrpExchange As New GUI.cmpCombobox
 
     Friend Sub DrpExchange_SelectedValueChanged(ByVal sender As Object, ByVal e As EventArgs)
     End Sub
 
-    Friend Const DrpParticipantCode As String = "DrpParticipantCode"
+    Friend WithEvents DrpParticipantCode As New GUI.cmpTextbox
 
-    Friend DrpProClient As Object
+    Friend WithEvents DrpProClient As New GUI.cmpTextbox
 
     Friend Sub EnableDisableSubuserSettings()
     End Sub
@@ -251,13 +255,17 @@ Partial Class frmMultilegOrderEntryPanel
 
     Friend objModifyInfo As Object
 
-    Friend objNewUserControl As Object
+    ''' <summary>The panel's order legs.</summary>
+    Friend objNewUserControl As MultiLegOrderEntryControl
 
-    Friend objNewUserControlMLEntry As Object
+    ''' <summary>The panel's order legs.</summary>
+    Friend objNewUserControlMLEntry As MultiLegOrderEntryControl
 
-    Friend objNewUserControlMLEntry2 As Object
+    ''' <summary>The panel's order legs.</summary>
+    Friend objNewUserControlMLEntry2 As MultiLegOrderEntryControl
 
-    Friend objNewUserControlMLEntry3 As Object
+    ''' <summary>The panel's order legs.</summary>
+    Friend objNewUserControlMLEntry3 As MultiLegOrderEntryControl
 
     Friend OrderBookResponseHandler As Object
 
@@ -279,7 +287,10 @@ Partial Class frmMultilegOrderEntryPanel
     Friend Sub SetACGroupCombo(Optional ByVal p1 As Object = Nothing)
     End Sub
 
-    Friend Settings As Object
+    Friend NotInheritable Class Settings
+        Public Shared gControlBOIds As Object
+        Public Shared gUserId As Object
+    End Class
 
     Friend Sub ShowFormMessage(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing, Optional ByVal p4 As Object = Nothing, Optional ByVal p5 As Object = Nothing)
     End Sub

@@ -3,7 +3,7 @@
 ''' </summary>
 Partial Class frmNewMW
 
-    Friend Const AddRowToMW As String = "AddRowToMW"
+    Friend AddRowToMW As Object() = New Object(99) {}
 
     Friend Function checkForMaxScrips() As Boolean
         Return Nothing
@@ -48,7 +48,9 @@ Partial Class frmNewMW
 
     Friend Const MarketWatchId As String = "MarketWatchId"
 
-    Friend MarketWatchVM As Object
+    Friend NotInheritable Class MarketWatchVM
+        Public Shared hasMarketWatchChanged As Object
+    End Class
 
     Friend Sub ObjectIniaitlized(ByVal sender As Object, ByVal e As EventArgs)
     End Sub

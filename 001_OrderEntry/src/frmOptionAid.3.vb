@@ -40,14 +40,14 @@ Partial Public Class frmOptionAid
                     Dim pSeg As String = GetValue(OptionSearch.GetInstance.SegmentColumnName, EMPTY_STRING)
 
                     ' A missing segment falls back to GENERAL_EQ.
-                    If String.IsNullOrEmpty(pSeg) Then pSeg = Constants.GENERAL_EQ
+                    If String.IsNullOrEmpty(pSeg) Then pSeg = Constants.General.GENERAL_EQ
 
                     ' ZALVITRO contracts are looked up by Name and other exchanges by Symbol. The same
                     ' split is used for the strike price lookup.
-                    If e.ExchangeId = Constants.EX_ZALVITRO_VALUE Then
-                        pSecurity = objSymbolInfo.GetScript(e.ExchangeId, CInt(Constants.MKT_EQUITY_VALUE), e.Name, pSeg)
+                    If e.ExchangeId = Constants.General.EX_ZALVITRO_VALUE Then
+                        pSecurity = objSymbolInfo.GetScript(e.ExchangeId, CInt(Constants.General.MKT_EQUITY_VALUE), e.Name, pSeg)
                     Else
-                        pSecurity = objSymbolInfo.GetScript(e.ExchangeId, CInt(Constants.MKT_EQUITY_VALUE), e.Symbol, pSeg)
+                        pSecurity = objSymbolInfo.GetScript(e.ExchangeId, CInt(Constants.General.MKT_EQUITY_VALUE), e.Symbol, pSeg)
                     End If
 
                     ' The stored token is passed with False before it is overwritten. Reversing
@@ -65,11 +65,11 @@ Partial Public Class frmOptionAid
 
                     Dim pCurrentObj As ContractBase
 
-                    If e.ExchangeId = Constants.EX_ZALVITRO_VALUE Then
+                    If e.ExchangeId = Constants.General.EX_ZALVITRO_VALUE Then
                         ' Spaces are removed from the instrument name before the lookup.
-                        pCurrentObj = objSymbolInfo.GetScript(e.ExchangeId, CInt(Constants.MKT_DERIVATIVE_VALUE), e.Name.ToString, e.InstrumentName.Replace(" ", "").ToString, e.ExpiryDate.ToString, EMPTY_STRING, String.Empty, True)
+                        pCurrentObj = objSymbolInfo.GetScript(e.ExchangeId, CInt(Constants.General.MKT_DERIVATIVE_VALUE), e.Name.ToString, e.InstrumentName.Replace(" ", "").ToString, e.ExpiryDate.ToString, EMPTY_STRING, String.Empty, True)
                     Else
-                        pCurrentObj = objSymbolInfo.GetScript(e.ExchangeId, CInt(Constants.MKT_DERIVATIVE_VALUE), e.Symbol, e.InstrumentName.Replace(" ", "").ToString, e.ExpiryDate.ToString, EMPTY_STRING, String.Empty)
+                        pCurrentObj = objSymbolInfo.GetScript(e.ExchangeId, CInt(Constants.General.MKT_DERIVATIVE_VALUE), e.Symbol, e.InstrumentName.Replace(" ", "").ToString, e.ExpiryDate.ToString, EMPTY_STRING, String.Empty)
                     End If
 
 
@@ -107,7 +107,7 @@ Partial Public Class frmOptionAid
             cmbShareBroker.OptionType = e.OptionType
 
             Dim strPrices As String()
-            If cmbShareBroker.ExchangeId = Constants.EX_ZALVITRO_VALUE Then
+            If cmbShareBroker.ExchangeId = Constants.General.EX_ZALVITRO_VALUE Then
                 strPrices = objSymbolInfo.GetStrikePrices(e.ExchangeId, e.Name, e.InstrumentName, e.ExpiryDate, e.MarketId, True)
             Else
                 strPrices = objSymbolInfo.GetStrikePrices(e.ExchangeId, e.Symbol, e.InstrumentName, e.ExpiryDate, e.MarketId, False)
@@ -424,14 +424,14 @@ Partial Public Class frmOptionAid
         End Try
     End Sub
     Private Sub lnkLastPrice_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
-        If cmbShareBroker.ExchangeId = Constants.EX_ZALVITRO_VALUE Then
+        If cmbShareBroker.ExchangeId = Constants.General.EX_ZALVITRO_VALUE Then
             ' NSE uses Symbol, while ZALVITRO, NCDEX and MCX use Name. Other exchanges send no request.
             RequestLastPrice(cmbShareBroker.CurrentContract.Name)
-        ElseIf cmbShareBroker.ExchangeId = Constants.EX_NSE_VALUE Then
+        ElseIf cmbShareBroker.ExchangeId = Constants.General.EX_NSE_VALUE Then
             RequestLastPrice(cmbShareBroker.CurrentContract.Symbol)
-        ElseIf cmbShareBroker.ExchangeId = Constants.EX_NCDEX_VALUE Then
+        ElseIf cmbShareBroker.ExchangeId = Constants.General.EX_NCDEX_VALUE Then
             RequestLastPrice(cmbShareBroker.CurrentContract.Name)
-        ElseIf cmbShareBroker.ExchangeId = Constants.EX_MCX_VALUE Then
+        ElseIf cmbShareBroker.ExchangeId = Constants.General.EX_MCX_VALUE Then
             RequestLastPrice(cmbShareBroker.CurrentContract.Name)
         End If
     End Sub
@@ -554,24 +554,24 @@ Partial Public Class frmOptionAid
                 Try
                     ' The seven labels show spot plus −3 to +3 deviations. With spot 1000 and
                     ' deviation 57.34 they run from 827.98 to 1172.02.
-                    lbSpotLTP3stepdn.Text = (-3 * spotstdDev + spotLTP).ToString(Constants.FOURDECIMALFORMAT)
-                    lbSpotLTP2stepdn.Text = (-2 * spotstdDev + spotLTP).ToString(Constants.FOURDECIMALFORMAT)
-                    lbSpotLTP1stepdn.Text = (-1 * spotstdDev + spotLTP).ToString(Constants.FOURDECIMALFORMAT)
-                    lbSpotLTPcurrent.Text = (0 * spotstdDev + spotLTP).ToString(Constants.FOURDECIMALFORMAT)
-                    lbSpotLTP1stepup.Text = (1 * spotstdDev + spotLTP).ToString(Constants.FOURDECIMALFORMAT)
-                    lbSpotLTP2stepUp.Text = (2 * spotstdDev + spotLTP).ToString(Constants.FOURDECIMALFORMAT)
-                    lbSpotLTP3spUp.Text = (3 * spotstdDev + spotLTP).ToString(Constants.FOURDECIMALFORMAT)
+                    lbSpotLTP3stepdn.Text = (-3 * spotstdDev + spotLTP).ToString(Constants.General.FOURDECIMALFORMAT)
+                    lbSpotLTP2stepdn.Text = (-2 * spotstdDev + spotLTP).ToString(Constants.General.FOURDECIMALFORMAT)
+                    lbSpotLTP1stepdn.Text = (-1 * spotstdDev + spotLTP).ToString(Constants.General.FOURDECIMALFORMAT)
+                    lbSpotLTPcurrent.Text = (0 * spotstdDev + spotLTP).ToString(Constants.General.FOURDECIMALFORMAT)
+                    lbSpotLTP1stepup.Text = (1 * spotstdDev + spotLTP).ToString(Constants.General.FOURDECIMALFORMAT)
+                    lbSpotLTP2stepUp.Text = (2 * spotstdDev + spotLTP).ToString(Constants.General.FOURDECIMALFORMAT)
+                    lbSpotLTP3spUp.Text = (3 * spotstdDev + spotLTP).ToString(Constants.General.FOURDECIMALFORMAT)
 
-                    lbprobnewLowestSpotlevel.Text = STRING_FORMAT + nupLTPnewlowestSpot.Value.ToString(Constants.FOURDECIMALFORMAT)
+                    lbprobnewLowestSpotlevel.Text = STRING_FORMAT + nupLTPnewlowestSpot.Value.ToString(Constants.General.FOURDECIMALFORMAT)
                     ' With True, NormDist returns the cumulative probability, so this is the
                     ' percent chance of ending below the new lowest level. It is stored in
                     ' tbLTPnewHighestProbability.
-                    tbLTPnewHighestProbability.Text = (xls.WorksheetFunction.NormDist(CDbl(nupLTPnewlowestSpot.Value), spotLTP, spotstdDev, True) * 100).ToString(Constants.FOURDECIMALFORMAT)
-                    lbProbnewHighestSpotlevel.Text = STRING_SET + nupLTPnewHighestspot.Value.ToString(Constants.FOURDECIMALFORMAT)
+                    tbLTPnewHighestProbability.Text = (xls.WorksheetFunction.NormDist(CDbl(nupLTPnewlowestSpot.Value), spotLTP, spotstdDev, True) * 100).ToString(Constants.General.FOURDECIMALFORMAT)
+                    lbProbnewHighestSpotlevel.Text = STRING_SET + nupLTPnewHighestspot.Value.ToString(Constants.General.FOURDECIMALFORMAT)
                     ' One minus the cumulative value gives the percent chance of ending above the
                     ' new highest level. It is stored in tbLTPnewLowestProbability.
-                    tbLTPnewLowestProbability.Text = ((1 - xls.WorksheetFunction.NormDist(CDbl(nupLTPnewHighestspot.Value), spotLTP, spotstdDev, True)) * 100).ToString(Constants.FOURDECIMALFORMAT)
-                    lbLTPBand.Text = STRING_CONDITION + nupLTPnewlowestSpot.Value.ToString(Constants.FOURDECIMALFORMAT) + STRING_AND + nupLTPnewHighestspot.Value.ToString(Constants.FOURDECIMALFORMAT)
+                    tbLTPnewLowestProbability.Text = ((1 - xls.WorksheetFunction.NormDist(CDbl(nupLTPnewHighestspot.Value), spotLTP, spotstdDev, True)) * 100).ToString(Constants.General.FOURDECIMALFORMAT)
+                    lbLTPBand.Text = STRING_CONDITION + nupLTPnewlowestSpot.Value.ToString(Constants.General.FOURDECIMALFORMAT) + STRING_AND + nupLTPnewHighestspot.Value.ToString(Constants.General.FOURDECIMALFORMAT)
                     ' The band is what remains of 100 after both tails. It is parsed back from the
                     ' two text boxes, so it carries their four-decimal rounding and needs both to
                     ' be filled just above. When the lowest level is above the highest, the tails

@@ -107,7 +107,7 @@ Partial Class frmOptionAid
 
     Friend WithEvents lbProbnewHighestSpotlevel As New GUI.cmpLabel
 
-    Friend lbprobnewLowestSpotlevel As Object
+    Friend WithEvents lbprobnewLowestSpotlevel As New GUI.cmpTextbox
 
     Friend WithEvents lbSpotLTP1stepdn As New GUI.cmpLabel
 
@@ -132,7 +132,7 @@ Partial Class frmOptionAid
 
     Friend mobjControllerForm As New ArrayList
 
-    Friend nudTableStartSpot As Object
+    Friend WithEvents nudTableStartSpot As New NumericUpDown
 
     Friend NotInheritable Class NumericUpDown11
         Public Const Maximum As String = "Maximum"
@@ -146,26 +146,26 @@ Partial Class frmOptionAid
         Public Const Value As String = "Value"
     End Class
 
-    Friend NumericUpDown17 As Object
+    Friend WithEvents NumericUpDown17 As New GUI.cmpTextbox
 
-    Friend NumericUpDown18 As Object
+    Friend WithEvents NumericUpDown18 As New GUI.cmpTextbox
 
-    Friend NumericUpDown2 As Object
+    Friend WithEvents NumericUpDown2 As New GUI.cmpTextbox
 
     Friend NotInheritable Class NumericUpDown3
         Public Const Maximum As String = "Maximum"
     End Class
 
-    Friend NumericUpDown4 As Object
+    Friend WithEvents NumericUpDown4 As New GUI.cmpTextbox
 
-    Friend NumericUpDown5 As Object
+    Friend WithEvents NumericUpDown5 As New NumericUpDown
 
     Friend NotInheritable Class NumericUpDown7
         Public Const Maximum As String = "Maximum"
         Public Const Value As String = "Value"
     End Class
 
-    Friend NumericUpDown8 As Object
+    Friend WithEvents NumericUpDown8 As New GUI.cmpTextbox
 
     Friend NotInheritable Class NumericUpDown9
         Public Const Maximum As String = "Maximum"
@@ -196,9 +196,7 @@ Partial Class frmOptionAid
     Friend Sub PopulateTables(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
     End Sub
 
-    Friend NotInheritable Class RadioButton11
-        Public Const Checked As String = "Checked"
-    End Class
+    Friend WithEvents RadioButton11 As New GUI.cmpCheckbox
 
     Friend rateIntrest As Object
 
@@ -261,21 +259,21 @@ Partial Class frmOptionAid
 
     Friend tcVirtualPrice As Object
 
-    Friend TextBox1 As Object
+    Friend WithEvents TextBox1 As New GUI.cmpTextbox
 
-    Friend TextBox2 As Object
+    Friend WithEvents TextBox2 As New NumericUpDown
 
-    Friend TextBox3 As Object
+    Friend WithEvents TextBox3 As New GUI.cmpTextbox
 
-    Friend TextBox4 As Object
+    Friend WithEvents TextBox4 As New GUI.cmpTextbox
 
-    Friend TextBox5 As Object
+    Friend WithEvents TextBox5 As New GUI.cmpTextbox
 
-    Friend TextBox6 As Object
+    Friend WithEvents TextBox6 As New GUI.cmpTextbox
 
     Friend Const TOKEN_SEPARATOR As String = "TOKEN_SEPARATOR"
 
-    Friend tpgEditablevalues As Object
+    Friend WithEvents tpgEditablevalues As New GUI.cmpTextbox
 
     Friend NotInheritable Class TrackBar13
         Public Const Value As String = "Value"
@@ -285,7 +283,7 @@ Partial Class frmOptionAid
         Public Const Maximum As String = "Maximum"
     End Class
 
-    Friend TrackBar15 As Object
+    Friend WithEvents TrackBar15 As New GUI.cmpTextbox
 
     Friend NotInheritable Class TrackBar5
         Public Const Maximum As String = "Maximum"
@@ -327,7 +325,7 @@ Partial Class frmOptionAid
     Friend Sub UpdateFields(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
     End Sub
 
-    Friend vPaper As Object
+    Friend WithEvents vPaper As New GUI.cmpTextbox
 
     Friend 쿻 As Object
 

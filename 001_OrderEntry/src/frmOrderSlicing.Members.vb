@@ -15,7 +15,7 @@ Partial Class frmOrderSlicing
 
     Friend Const BulkQtyAllowed As String = "BulkQtyAllowed"
 
-    Friend CashOrderSliceControl As Object
+    Friend WithEvents CashOrderSliceControl As New GUI.cmpTextbox
 
     Friend WithEvents chkAllAccount As New GUI.cmpCheckbox
 
@@ -47,11 +47,11 @@ Partial Class frmOrderSlicing
 
     Friend WithEvents cmbValidity As New GUI.cmpCombobox
 
-    Friend cmdSave As Object
+    Friend WithEvents cmdSave As New GUI.cmpTextbox
 
-    Friend cmdStart As Object
+    Friend WithEvents cmdStart As New GUI.cmpTextbox
 
-    Friend cmdStop As Object
+    Friend WithEvents cmdStop As New GUI.cmpTextbox
 
     Friend Const CONTINUOUS_SLICCINGE_TYPE_NO_OF_MESSAGE As String = "CONTINUOUS_SLICCINGE_TYPE_NO_OF_MESSAGE"
 
@@ -67,7 +67,7 @@ Partial Class frmOrderSlicing
 
     Friend dicDataPoints As Object() = New Object(99) {}
 
-    Friend dtgData As Object
+    Friend WithEvents dtgData As New GUI.cmpTextbox
 
     Friend WithEvents dtpEndTime As New DateTimePicker
 
@@ -115,15 +115,15 @@ Partial Class frmOrderSlicing
 
     Friend Const FreezeQtyAllowed As String = "FreezeQtyAllowed"
 
-    Friend gbOrderDetail As Boolean
+    Friend gbOrderDetail As Object
 
-    Friend gbSpecifyPrice As Boolean
+    Friend gbSpecifyPrice As Object
 
-    Friend gbTimeInterval As Boolean
+    Friend gbTimeInterval As Object
 
-    Friend gbTradeCalendarPanel As Boolean
+    Friend gbTradeCalendarPanel As Object
 
-    Friend gbTypeOfQuantity As Boolean
+    Friend gbTypeOfQuantity As Object
 
     Friend Function GetNextSliceQuantity() As Object
         Return Nothing
@@ -133,15 +133,15 @@ Partial Class frmOrderSlicing
         Return Nothing
     End Function
 
-    Friend hostProduct As Object
+    Friend WithEvents hostProduct As New GUI.cmpTextbox
 
     Friend hsdTable As Object
 
-    Friend infProgress As Object
+    Friend WithEvents infProgress As New GUI.cmpTextbox
 
     Friend LocalScriptMaster As Object
 
-    Friend lstbxMessages As Object
+    Friend WithEvents lstbxMessages As New GUI.cmpTextbox
 
     Friend WithEvents lvwGridViewData As New ListView
 
@@ -217,7 +217,7 @@ Partial Class frmOrderSlicing
 
     Friend Const OUT_RIGHT_SLICING_SUCCESS_MESSAGE As String = "OUT_RIGHT_SLICING_SUCCESS_MESSAGE"
 
-    Friend panelTradeCalendarLegend As Object
+    Friend WithEvents panelTradeCalendarLegend As New GUI.cmpTextbox
 
     Friend WithEvents pbOrderDetailInfo As New PictureBox
 
@@ -230,7 +230,7 @@ Partial Class frmOrderSlicing
 
     Friend WithEvents pnlStartTime As New GUI.cmpPanel
 
-    Friend Const RefreshQuoteInformation As String = "RefreshQuoteInformation"
+    Friend RefreshQuoteInformation As Object() = New Object(99) {}
 
     Friend RSplitterC13 As Object() = New Object(99) {}
 
@@ -270,7 +270,7 @@ Partial Class frmOrderSlicing
         End Get
     End Property
 
-    Friend WithEvents ucOrderZalroroControl As New Control
+    Friend WithEvents ucOrderZalroroControl As New LoginBackOfficeIdControl.BackOffice
 
     Friend NotInheritable Class UserBackOfficeInfo
         Public Const UserBackOfficeId As String = "UserBackOfficeId"

@@ -3,6 +3,12 @@
 ''' </summary>
 Partial Class frmPartialSquareOffQtyForm
 
-    Friend GlobalMembers As Object
+    Friend NotInheritable Class GlobalMembers
+        Public Const THEMES As String = "THEMES"
+        Public Shared strFont As Object
+        Public Shared strQtySholdBeGreater As Object
+        Public Shared strQtySholdBeLess As Object
+        Public Shared strRemoveKeySkipWord As Object
+    End Class
 
 End Class

@@ -7,7 +7,7 @@ Partial Class frmQuoteOrderEntry
 
     Friend Const ACTIVE_STATUS_ID As String = "ACTIVE_STATUS_ID"
 
-    Friend AppliedPriceComboBox As Object
+    Friend WithEvents AppliedPriceComboBox As New GUI.cmpTextbox
 
     Friend Const BLANK_STRING As String = ""
 
@@ -132,7 +132,7 @@ Partial Class frmQuoteOrderEntry
 
     Friend WithEvents cmbMarketCondition As New GUI.cmpCombobox
 
-    Friend CStrategy_Key As Object
+    Friend WithEvents CStrategy_Key As New GUI.cmpTextbox
 
     Friend Const CStrategy_Name As String = "CStrategy_Name"
 
@@ -140,7 +140,7 @@ Partial Class frmQuoteOrderEntry
 
     Friend WithEvents ctlSelectAccount_order As New LoginBackOfficeIdControl.BackOffice
 
-    Friend DERIVATIVE_COMBO_SELECTED As Object
+    Friend WithEvents DERIVATIVE_COMBO_SELECTED As New GUI.cmpTextbox
 
     Friend Sub disableEnableOnlyTrade(Optional ByVal p1 As Object = Nothing)
     End Sub
@@ -151,9 +151,9 @@ Partial Class frmQuoteOrderEntry
     Friend Sub EnableDisableControls(Optional ByVal p1 As Object = Nothing)
     End Sub
 
-    Friend EQUITY_SYMBOLS_FILTERED As Object
+    Friend WithEvents EQUITY_SYMBOLS_FILTERED As New GUI.cmpTextbox
 
-    Friend ExpMonthTextBox As Object
+    Friend WithEvents ExpMonthTextBox As New GUI.cmpTextbox
 
     Friend Sub FormLoad()
     End Sub
@@ -198,7 +198,10 @@ Partial Class frmQuoteOrderEntry
 
     Friend gIsDefaultConfirmKey As Boolean
 
-    Friend GlobalModule As Object
+    Friend NotInheritable Class GlobalModule
+        Public Shared g_strNSEEquitiesIncludingETFs As Object
+        Public Shared g_strZALVITROEquitiesIncludingETFs As Object
+    End Class
 
     Friend gLoginDetails As Object
 
@@ -252,7 +255,7 @@ Partial Class frmQuoteOrderEntry
 
     Friend WithEvents mucSubId As New LoginBackOfficeIdControl.BackOffice
 
-    Friend nudProfitDisplay As Object
+    Friend WithEvents nudProfitDisplay As New GUI.cmpTextbox
 
     Friend objOfflineScript As Object
 
@@ -309,7 +312,7 @@ Partial Class frmQuoteOrderEntry
 
     Friend Const STR_ZERO As String = "0"
 
-    Friend StrategyComboBox As Object
+    Friend WithEvents StrategyComboBox As New GUI.cmpTextbox
 
     Friend WithEvents txt_buy_price_lmt As New GUI.cmpTextbox
 
@@ -368,7 +371,7 @@ Partial Class frmQuoteOrderEntry
 
     Friend WithEvents txtSellPendingRounds As New GUI.cmpTextbox
 
-    Friend txtstatus As Object
+    Friend WithEvents txtstatus As New GUI.cmpTextbox
 
     Friend WithEvents txtStopPrice As New GUI.cmpTextbox
 
@@ -376,6 +379,6 @@ Partial Class frmQuoteOrderEntry
 
     Friend WithEvents ucDrvContractSelector As New ContractSelector.ContractSelector
 
-    Friend UnderlyingTextBox As Object
+    Friend WithEvents UnderlyingTextBox As New GUI.cmpTextbox
 
 End Class

@@ -7,7 +7,7 @@ namespace Constants
     /// ids and names, order, product and validity codes, local database names, control types,
     /// separators and texts. Visual Basic files import it with Imports Constants.General.
     /// </summary>
-    public static class General
+    public static partial class General
     {
         /// <summary>
         /// Server replies: record positions, status codes and separators. Records are split on "~" and fields on "|"; the status record is row 0 and list data starts at row 5.

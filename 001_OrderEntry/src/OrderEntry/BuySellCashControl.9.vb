@@ -340,7 +340,7 @@ Partial Public Class BuySellCashControl
         Dim mktdepth As New System.Text.StringBuilder
         If Not String.IsNullOrWhiteSpace(mstrRawKey) Then
             mktdepth.Append(mstrRawKey)
-            mktdepth.Append(Constants.NewLineString)
+            mktdepth.Append(Constants.General.NewLineString)
         End If
         Dim sendstring As String
         If pblnSubscribeMode = True Then

@@ -8,13 +8,24 @@ Partial Class BuySellCashControl
     Friend Sub AddHandlers()
     End Sub
 
-    Friend AllMasters As Object
+    Friend NotInheritable Class AllMasters
+        Public Const DefaultProfessional As String = "DefaultProfessional"
+        Public Const IsComm As String = "IsComm"
+        Public Const IsEquity As String = "IsEquity"
+        Public Shared MarketData As Object
+        Public Shared Masters As Object
+        Public Shared ScripMaster As Object
+        Public Const SkipOrderDefaults As String = "SkipOrderDefaults"
+        Public Shared adminDL As Object
+        Public Shared apApprovalDetails As Object
+        Public Shared scripDetails As Object
+    End Class
 
     Friend Const APPLICATION_FORM_TEXT_MULTI_LEG As String = "APPLICATION_FORM_TEXT_MULTI_LEG"
 
-    Friend ARB_OrderRefID As Object
+    Friend WithEvents ARB_OrderRefID As New GUI.cmpTextbox
 
-    Friend AVGVAL As Object
+    Friend WithEvents AVGVAL As New GUI.cmpTextbox
 
     Friend BACKOFFICEIDVAL As String = String.Empty
 
@@ -184,7 +195,7 @@ Partial Class BuySellCashControl
 
     Friend COMPANY As String = String.Empty
 
-    Friend CompName As Object
+    Friend WithEvents CompName As New GUI.cmpTextbox
 
     Friend Const ControlsDecisionTaken As String = "ControlsDecisionTaken"
 
@@ -232,7 +243,7 @@ Partial Class BuySellCashControl
 
     Friend ForceFullOrder As Object() = New Object(99) {}
 
-    Friend g_dtInternalCPCodes As Date
+    Friend g_dtInternalCPCodes As Object
 
     Friend g_strMessageBoxTitle As String = String.Empty
 
@@ -266,15 +277,25 @@ Partial Class BuySellCashControl
         Return Nothing
     End Function
 
-    Friend Const GetExchangeId As String = "GetExchangeId"
+    Friend Function GetExchangeId(Optional ByVal p1 As Object = Nothing) As Object
+        Return Nothing
+    End Function
 
-    Friend Const GetLongExpiryDateForScript As String = "GetLongExpiryDateForScript"
+    Friend Function GetLongExpiryDateForScript(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing) As Object
+        Return Nothing
+    End Function
 
-    Friend Const GetMarketId As String = "GetMarketId"
+    Friend Function GetMarketId(Optional ByVal p1 As Object = Nothing) As Object
+        Return Nothing
+    End Function
 
-    Friend Const GetPaddedString As String = "GetPaddedString"
+    Friend Function GetPaddedString(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing) As Object
+        Return Nothing
+    End Function
 
-    Friend Const GetSegmentId As String = "GetSegmentId"
+    Friend Function GetSegmentId(Optional ByVal p1 As Object = Nothing) As Object
+        Return Nothing
+    End Function
 
     Friend Sub GetTimeAndSalesData()
     End Sub
@@ -364,7 +385,7 @@ Partial Class BuySellCashControl
 
     Friend m_objMDIParentWindowsForm As Object
 
-    Friend m_objMultiLeg As Object
+    Friend WithEvents m_objMultiLeg As New GUI.cmpTextbox
 
     Friend m_objScripMaster As Object
 
@@ -412,13 +433,13 @@ Partial Class BuySellCashControl
 
     Friend OrderPrefVoiceRecoSetting As Object() = New Object(99) {}
 
-    Friend PRC As Object
+    Friend WithEvents PRC As New GUI.cmpTextbox
 
     Friend PRICE As String = String.Empty
 
     Friend Const ProBackOfficeId As String = "ProBackOfficeId"
 
-    Friend QTY As Object
+    Friend WithEvents QTY As New GUI.cmpTextbox
 
     Friend Sub RefreshOrderControls()
     End Sub
@@ -430,15 +451,15 @@ Partial Class BuySellCashControl
     End Sub
 
     Friend NotInheritable Class ScriptManager
-        Public Const ScriptDetails As String = "ScriptDetails"
+        Public Shared ScriptDetails As Object
     End Class
 
-    Friend scSymbolSearch As Object
+    Friend WithEvents scSymbolSearch As New GUI.cmpTextbox
 
     Friend Const SEGMENT_ID As String = "SEGMENT_ID"
 
     Friend NotInheritable Class SessionUser
-        Public Const LoginDetails As String = "LoginDetails"
+        Public Shared LoginDetails As Object
     End Class
 
     Friend Sub SetControlTags()
@@ -470,7 +491,7 @@ Partial Class BuySellCashControl
         Public Const Volume As String = "Volume"
     End Class
 
-    Friend TRIGVAL As Object
+    Friend WithEvents TRIGVAL As New GUI.cmpTextbox
 
     Friend ReadOnly Property txtBackOffice As LoginBackOfficeIdControl.BackOffice
         Get
@@ -548,7 +569,7 @@ Partial Class BuySellCashControl
 
     Friend WithEvents txtSubBrokerCode As New GUI.cmpTextbox
 
-    Friend txttoken As Object
+    Friend WithEvents txttoken As New GUI.cmpTextbox
 
     Friend WithEvents ucSearch As New LoginBackOfficeIdControl.BackOffice
 

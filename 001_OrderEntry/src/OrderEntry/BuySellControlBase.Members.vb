@@ -15,7 +15,7 @@ Partial Class BuySellControlBase
 
     Friend Const NSE_PRICE As String = "NSE_PRICE"
 
-    Friend Const ORDERENTRYMODES As String = "ORDERENTRYMODES"
+    Friend ORDERENTRYMODES As Object
 
     Friend Const VSATMKT_COMMTRGPRICE_FORMAT0 As String = "VSATMKT_COMMTRGPRICE_FORMAT0"
 

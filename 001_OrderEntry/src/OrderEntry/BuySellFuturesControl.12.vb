@@ -410,7 +410,7 @@ Partial Public Class BuySellFuturesControl
 
         Catch ex As Exception
             ' A failure is shown to the user and not rethrown.
-            MessageBox.Show(Constants.ERR_FETCH_CPCODES, ex.Message)
+            MessageBox.Show(Constants.General.ERR_FETCH_CPCODES, ex.Message)
         Finally
             ' Closing again here covers the error path. Close on an already closed OleDbConnection
             ' does not throw.

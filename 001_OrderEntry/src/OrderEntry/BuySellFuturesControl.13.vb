@@ -81,13 +81,13 @@ Partial Public Class BuySellFuturesControl
                     If 큱.Text <> Label_QUANTITY_TEXT Then
                         큱.Text = Label_QUANTITY_TEXT
                     End If
-                    퀵.Text = Constants.EMPTY_STRING
+                    퀵.Text = Constants.General.EMPTY_STRING
                 Else
                     ' Other markets show a trade-value label and clear 퀵.
                     If 큱.Text = Label_QUANTITY_TEXT Then
                         큱.Text = Label_TRADE_VALUE_WITHOUT_BRACK
                     End If
-                    퀵.Text = Constants.EMPTY_STRING
+                    퀵.Text = Constants.General.EMPTY_STRING
                 End If
             End If
 
@@ -130,7 +130,7 @@ Partial Public Class BuySellFuturesControl
                             If intPendingQty > 0 Then
                                 퀐.Text = CStr(intPendingQty)
                             Else
-                                퀐.Text = Constants.EMPTY_STRING
+                                퀐.Text = Constants.General.EMPTY_STRING
                             End If
                         End If
                     End If
@@ -163,7 +163,7 @@ Partial Public Class BuySellFuturesControl
             If (쿼.Items.Count > 0) Then
                 쿼.DataSource = Nothing
             End If
-            쿼.Text = Constants.EMPTY_STRING
+            쿼.Text = Constants.General.EMPTY_STRING
             쿼.Enabled = False
 
         Else
@@ -171,12 +171,12 @@ Partial Public Class BuySellFuturesControl
             If mstrTempBackOfficeId IsNot Nothing AndAlso mstrTempBackOfficeId.Trim().Length > 0 Then
                 큣.SetTxtBackOfficeId = mstrTempBackOfficeId
                 ' Cleared so the saved id is restored only once.
-                mstrTempBackOfficeId = Constants.EMPTY_STRING
+                mstrTempBackOfficeId = Constants.General.EMPTY_STRING
             End If
 
             ' Drops the PRO value so it is not kept for a client order.
             If 큣.SubUserBackOfficeId.Trim().ToUpper() = Global.큕.퀭.퀎큆 OrElse 큣.Text.Trim().ToUpper() = Global.큕.퀭.퀎큆 Then
-                큣.SetTxtBackOfficeId = Constants.EMPTY_STRING
+                큣.SetTxtBackOfficeId = Constants.General.EMPTY_STRING
             End If
 
             큣.Enabled = True

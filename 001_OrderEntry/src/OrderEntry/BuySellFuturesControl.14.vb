@@ -246,7 +246,7 @@ Partial Public Class BuySellFuturesControl
                     priceValueText.Text = Math.Round(Math.Round((CType(priceValueText.Text, Double) / tickSize), MidpointRounding.AwayFromZero) * tickSize, 4)
                     ' The digits after '.' are padded by their count toward the four places used
                     ' in the rounding above.
-                    If priceValueText.Text.IndexOf(Constants.NUMBER_DECIMALSEPARATOR) > 0 Then
+                    If priceValueText.Text.IndexOf(Constants.General.NUMBER_DECIMALSEPARATOR) > 0 Then
                         If (priceValueText.Text.Trim.Split("."c))(1).Length = 3 Then
                             priceValueText.Text = priceValueText.Text & Constants.General.VALUE_ZERO
                         End If
@@ -260,7 +260,7 @@ Partial Public Class BuySellFuturesControl
                         priceValueText.Text = (CType(Me.GetPriceRequestControl(), TextBox)).Text & constZeroDecimalDigits
                     End If
                 ElseIf CType(priceValueText.Text.Trim, Double) <> 0 AndAlso checkBoxChecked AndAlso (m_BusinessLogic.EMS.GetExchangeId(m_derivativesOEForm.Exchange) = Constants.General.EX_ZALVITRO_VALUE OrElse (m_BusinessLogic.EMS.GetExchangeId(m_derivativesOEForm.Exchange) = Constants.General.EX_NSE_VALUE AndAlso m_BusinessLogic.EMS.GetMarketId(m_derivativesOEForm.Market) = Constants.General.MKT_COMMODITIES_VALUE)) Then
-                    If priceValueText.Text.IndexOf(Constants.NUMBER_DECIMALSEPARATOR) > 0 Then
+                    If priceValueText.Text.IndexOf(Constants.General.NUMBER_DECIMALSEPARATOR) > 0 Then
                         If (priceValueText.Text.Trim.Split("."c))(1).Length = 1 Then
                             If m_derivativesOEForm.ContractInfo.DecimalLocator = 2 Then
                                 priceValueText.Text = priceValueText.Text & Constants.General.VALUE_ZERO
@@ -301,7 +301,7 @@ Partial Public Class BuySellFuturesControl
                         Else
                             priceValueText.Text = Math.Round(Math.Round((CType(priceValueText.Text, Double) / tickSize), MidpointRounding.AwayFromZero) * tickSize, 2)
                         End If
-                        If priceValueText.Text.IndexOf(Constants.NUMBER_DECIMALSEPARATOR) > 0 Then
+                        If priceValueText.Text.IndexOf(Constants.General.NUMBER_DECIMALSEPARATOR) > 0 Then
                             If (priceValueText.Text.Trim.Split("."c))(1).Length = 1 Then
                                 If m_derivativesOEForm.ContractInfo.DecimalLocator = 2 Then
                                     priceValueText.Text = priceValueText.Text & Constants.General.VALUE_ZERO
@@ -349,7 +349,7 @@ Partial Public Class BuySellFuturesControl
                         ' tick 0.05, 101.33 / 0.05 = 2026.6, which rounds to 2027 and gives
                         ' 101.35.
                         priceValueText.Text = Math.Round(Math.Round((CType(priceValueText.Text, Double) / tickSize), MidpointRounding.AwayFromZero) * tickSize, 2)
-                        If priceValueText.Text.IndexOf(Constants.NUMBER_DECIMALSEPARATOR) > 0 Then
+                        If priceValueText.Text.IndexOf(Constants.General.NUMBER_DECIMALSEPARATOR) > 0 Then
                             If (priceValueText.Text.Trim.Split("."c))(1).Length = 1 Then
                                 priceValueText.Text = priceValueText.Text & Constants.General.VALUE_ZERO
                             End If

@@ -18,9 +18,11 @@ Partial Class BuySellFuturesControl
     Friend Sub AttachControlHandlers(Optional ByVal p1 As Object = Nothing)
     End Sub
 
-    Friend Const BackOfficeId As String = "BackOfficeId"
+    Friend NotInheritable Class BackOfficeId
+        Public Const SetTxtBackOfficeId As String = "SetTxtBackOfficeId"
+    End Class
 
-    Friend Const BackOfficeIdControl As String = "BackOfficeIdControl"
+    Friend BackOfficeIdControl As Object
 
     Friend Const BFO_STOPLOSS_MSG As String = "BFO_STOPLOSS_MSG"
 
@@ -40,11 +42,11 @@ Partial Class BuySellFuturesControl
     Friend WithEvents btnBuySell As New GUI.cmpButton
 
     Friend NotInheritable Class BuySellFutures
-        Public Const ExchangeLookup As String = "ExchangeLookup"
+        Public Shared ExchangeLookup As Object
         Public Const IsIVRSLogin As String = "IsIVRSLogin"
         Public Const IsSymbolFromWatchList As String = "IsSymbolFromWatchList"
         Public Const LeaveQtyBlank As String = ""
-        Public Const MWSnapshot As String = "MWSnapshot"
+        Public Shared MWSnapshot As Object
         Public Const NO_BACK_OFFICE_ID_REQUIRED As String = "NO_BACK_OFFICE_ID_REQUIRED"
     End Class
 
@@ -79,14 +81,20 @@ Partial Class BuySellFuturesControl
 
     Friend WithEvents chkGoodTillCancel As New GUI.cmpCheckbox
 
-    Friend Const ClearControls As String = "ClearControls"
+    Friend Function ClearControls() As Object
+        Return Nothing
+    End Function
 
     Friend Sub ClearInputFields()
     End Sub
 
     Friend Const CLIENT_TYPE As String = "CLIENT_TYPE"
 
-    Friend ClientMaster As Object
+    Friend NotInheritable Class ClientMaster
+        Public Const IVRS_LOGIN As String = "IVRS_LOGIN"
+        Public Shared blnDisableControlsOnSnSFutureControl As Object
+        Public Shared objINLogin As Object
+    End Class
 
     Friend clsBusinessLogic As Object
 
@@ -96,7 +104,7 @@ Partial Class BuySellFuturesControl
 
     Friend WithEvents CmbbxClntType As New GUI.cmpCombobox
 
-    Friend Const CmbBxExch As String = "CmbBxExch"
+    Friend WithEvents CmbBxExch As New GUI.cmpTextbox
 
     Friend WithEvents CmbbxGtc As New GUI.cmpCombobox
 
@@ -166,22 +174,22 @@ Partial Class BuySellFuturesControl
 
     Friend WithEvents cmbValidityDate As New GUI.cmpCombobox
 
-    Friend cmdClear As Object
+    Friend WithEvents cmdClear As New GUI.cmpTextbox
 
-    Friend cmdSend As Object
+    Friend WithEvents cmdSend As New GUI.cmpTextbox
 
     Friend Sub CntrlSelector(ByVal sender As Object, ByVal e As EventArgs)
     End Sub
 
-    Friend Const ComboExpiry_SelectedIndexChanged As String = "ComboExpiry_SelectedIndexChanged"
+    Friend ComboExpiry_SelectedIndexChanged As Object() = New Object(99) {}
 
-    Friend Const ComboInstrumentName_SelectedIndexChanged As String = "ComboInstrumentName_SelectedIndexChanged"
+    Friend ComboInstrumentName_SelectedIndexChanged As Object() = New Object(99) {}
 
     Friend Sub ComboSettlements_SelectedIndexChanged(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
     End Sub
 
     Friend NotInheritable Class CommonObjects
-        Public Const EMS As String = "EMS"
+        Public Shared EMS As Object
     End Class
 
     Friend CONSPLUS As Object
@@ -198,7 +206,7 @@ Partial Class BuySellFuturesControl
 
     Friend dataSender As Object
 
-    Friend DatePickerGtd As Object
+    Friend WithEvents DatePickerGtd As New GUI.cmpTextbox
 
     Friend WithEvents ddcCPCode As New GUI.cmpCombobox
 
@@ -243,11 +251,11 @@ Partial Class BuySellFuturesControl
 
     Friend WithEvents Equity_tsDropDown As New GUI.cmpCombobox
 
-    Friend Equity_tsExchange As Object
+    Friend WithEvents Equity_tsExchange As New GUI.cmpTextbox
 
-    Friend Const ExchangeComboBox As String = "ExchangeComboBox"
+    Friend WithEvents ExchangeComboBox As New GUI.cmpTextbox
 
-    Friend Const ExpirySrike_Click As String = "ExpirySrike_Click"
+    Friend ExpirySrike_Click As Object() = New Object(99) {}
 
     Friend Sub FillRETCombo(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
     End Sub
@@ -319,7 +327,9 @@ Partial Class BuySellFuturesControl
         Return Nothing
     End Function
 
-    Friend Const GetExchangeControl As String = "GetExchangeControl"
+    Friend Function GetExchangeControl() As Object
+        Return Nothing
+    End Function
 
     Friend Function GetExchangeId(Optional ByVal p1 As Object = Nothing) As Object
         Return Nothing
@@ -328,9 +338,13 @@ Partial Class BuySellFuturesControl
     Friend Sub GetFUTOPTInfoForOpt(Optional ByVal p1 As Object = Nothing)
     End Sub
 
-    Friend Const GetNegoCheckControl As String = "GetNegoCheckControl"
+    Friend Function GetNegoCheckControl() As Object
+        Return Nothing
+    End Function
 
-    Friend Const GetOrderPriceTypeControl As String = "GetOrderPriceTypeControl"
+    Friend Function GetOrderPriceTypeControl() As Object
+        Return Nothing
+    End Function
 
     Friend Function GetOrderTypeValue(Optional ByVal p1 As Object = Nothing) As Object
         Return Nothing
@@ -340,9 +354,13 @@ Partial Class BuySellFuturesControl
         Return Nothing
     End Function
 
-    Friend Const GetPriceControl As String = "GetPriceControl"
+    Friend Function GetPriceControl() As Object
+        Return Nothing
+    End Function
 
-    Friend Const GetPriceRequestControl As String = "GetPriceRequestControl"
+    Friend Function GetPriceRequestControl() As Object
+        Return Nothing
+    End Function
 
     Friend Function GetQuantityControlName() As Object
         Return Nothing
@@ -352,7 +370,9 @@ Partial Class BuySellFuturesControl
         Return Nothing
     End Function
 
-    Friend Const GetScripCodeControl As String = "GetScripCodeControl"
+    Friend Function GetScripCodeControl() As Object
+        Return Nothing
+    End Function
 
     Friend Function GetUserLoginDetailProvider() As Object
         Return Nothing
@@ -378,13 +398,15 @@ Partial Class BuySellFuturesControl
 
     Friend GUIMain As Object
 
-    Friend Const HandleDerivativesOptionChain As String = "HandleDerivativesOptionChain"
+    Friend HandleDerivativesOptionChain As Object() = New Object(99) {}
 
     Friend HashMap As Hashtable = New Hashtable
 
     Friend htOrderPreferences As Object() = New Object(99) {}
 
-    Friend Const InitialisePage As String = "InitialisePage"
+    Friend Function InitialisePage() As Object
+        Return Nothing
+    End Function
 
     Friend Const INVALID_PRICE_MODIFICATION_MSG As String = "INVALID_PRICE_MODIFICATION_MSG"
 
@@ -411,7 +433,7 @@ Partial Class BuySellFuturesControl
 
     Friend WithEvents lblDisclosedVolume As New GUI.cmpLabel
 
-    Friend lbllotSize As Object
+    Friend WithEvents lbllotSize As New GUI.cmpTextbox
 
     Friend WithEvents lblPriceDesc As New GUI.cmpLabel
 
@@ -419,17 +441,17 @@ Partial Class BuySellFuturesControl
 
     Friend WithEvents lbNetChangePercent As New GUI.cmpLabel
 
-    Friend lbtxtBackOfficeId As Object
+    Friend WithEvents lbtxtBackOfficeId As New LoginBackOfficeIdControl.BackOffice
 
-    Friend lgnBackOfficeId As Object
+    Friend WithEvents lgnBackOfficeId As New LoginBackOfficeIdControl.BackOffice
 
     Friend Const LIMIT_ORDER_CONFIRMATION As String = "LIMIT_ORDER_CONFIRMATION"
 
-    Friend LoginBackOfficeId As Object
+    Friend WithEvents LoginBackOfficeId As New LoginBackOfficeIdControl.BackOffice
 
     Friend NotInheritable Class LoginInfo
-        Public Const EMS As String = "EMS"
-        Public Const LoginDetails As String = "LoginDetails"
+        Public Shared EMS As Object
+        Public Shared LoginDetails As Object
     End Class
 
     ''' <summary>The latest quotes of the broadcast.</summary>
@@ -457,7 +479,7 @@ Partial Class BuySellFuturesControl
 
     Friend objNameToForm As Object() = New Object(99) {}
 
-    Friend objQuickPlaceOrderWindow As Object
+    Friend WithEvents objQuickPlaceOrderWindow As New GUI.cmpTextbox
 
     Friend objScriptDetails As Object
 
@@ -512,7 +534,7 @@ Partial Class BuySellFuturesControl
     End Sub
 
     Friend NotInheritable Class PinFrameWork
-        Public Const MyTextData As String = "MyTextData"
+        Public Shared MyTextData As Object
         Public Const SubSelectedUserID As String = "SubSelectedUserID"
         Public Const SubUserBackOfficeId As String = "SubUserBackOfficeId"
         Public Const SubUserDetail As String = "SubUserDetail"
@@ -526,9 +548,9 @@ Partial Class BuySellFuturesControl
         Public Const QtyPlusPercent As String = "QtyPlusPercent"
     End Class
 
-    Friend QuantityPlusPercentTextBox As Object
+    Friend WithEvents QuantityPlusPercentTextBox As New GUI.cmpTextbox
 
-    Friend QuantityTextBox As Object
+    Friend WithEvents QuantityTextBox As New GUI.cmpTextbox
 
     Friend Const QUEST_PLACE_ORDER As String = "QUEST_PLACE_ORDER"
 
@@ -561,7 +583,9 @@ Partial Class BuySellFuturesControl
 
     Friend Const ROLLOVER_SUFFIX As String = "ROLLOVER_SUFFIX"
 
-    Friend Const ScripInfo As String = "ScripInfo"
+    Friend NotInheritable Class ScripInfo
+        Public Const Symbol As String = "Symbol"
+    End Class
 
     Friend NotInheritable Class ScriptCode
         Public Const Symbol As String = "Symbol"
@@ -573,12 +597,16 @@ Partial Class BuySellFuturesControl
     Friend Sub SetControlState(Optional ByVal p1 As Object = Nothing)
     End Sub
 
-    Friend Const SetDisclosedQuantityIndex As String = "SetDisclosedQuantityIndex"
+    Friend Function SetDisclosedQuantityIndex(Optional ByVal p1 As Object = Nothing) As Object
+        Return Nothing
+    End Function
 
     Friend Sub setDisplayDetails()
     End Sub
 
-    Friend Const SetEqtyTextBox As String = "SetEqtyTextBox"
+    Friend Function SetEqtyTextBox() As Object
+        Return Nothing
+    End Function
 
     Friend Sub SetExchangeMarket(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
     End Sub
@@ -658,7 +686,7 @@ Partial Class BuySellFuturesControl
         End Get
     End Property
 
-    Friend TxtbxTrigPrice As Object
+    Friend WithEvents TxtbxTrigPrice As New GUI.cmpTextbox
 
     Friend WithEvents txtCoverOrderPrice As New GUI.cmpTextbox
 
@@ -725,7 +753,7 @@ Partial Class BuySellFuturesControl
 
     Friend WithEvents txtTrigPrice As New GUI.cmpTextbox
 
-    Friend txtupcase As Object
+    Friend WithEvents txtupcase As New GUI.cmpTextbox
 
     Friend WithEvents txtUserComments As New GUI.cmpTextbox
 
@@ -767,19 +795,19 @@ Partial Class BuySellFuturesControl
 
     Friend WithEvents 쿼 As New GUI.cmpCombobox
 
-    Friend 퀏 As Object
+    Friend WithEvents 퀏 As New GUI.cmpTextbox
 
-    Friend 퀐 As Object
+    Friend WithEvents 퀐 As New GUI.cmpTextbox
 
-    Friend 퀲 As Object
+    Friend WithEvents 퀲 As New GUI.cmpTextbox
 
-    Friend 퀵 As Object
+    Friend WithEvents 퀵 As New GUI.cmpTextbox
 
-    Friend 큣 As Object
+    Friend WithEvents 큣 As New LoginBackOfficeIdControl.BackOffice
 
-    Friend 큱 As Object
+    Friend WithEvents 큱 As New GUI.cmpTextbox
 
-    Friend 큲 As Object
+    Friend WithEvents 큲 As New GUI.cmpTextbox
 
 End Class
 

@@ -43,7 +43,7 @@ Partial Public Class BuySellFuturesControl
         Get
             ' Rebuilt on every read, from the exchange combo's text and the order entry's market,
             ' so it follows the current selection.
-            m_key = BusinessLogic.CurrentToken & Constants.keySeperator & BusinessLogic.GetExchangeId(cmbExchange.Text) & Constants.keySeperator & BusinessLogic.GetMarketId(objDerivOrdEntry.Market)
+            m_key = BusinessLogic.CurrentToken & Constants.General.keySeperator & BusinessLogic.GetExchangeId(cmbExchange.Text) & Constants.General.keySeperator & BusinessLogic.GetMarketId(objDerivOrdEntry.Market)
             Return m_key
         End Get
     End Property

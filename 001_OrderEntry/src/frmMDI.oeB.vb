@@ -2,92 +2,12 @@ Imports System.Text.RegularExpressions
 Imports Constants.General
 
 ''' <summary>
-''' The main window's handlers of the market watch and order entry menus (market watches, scrip
-''' adding, formulas, order entry of each market, multi-leg, odd lot, 6A/7A, auction and exercise
-''' orders) and the order entry they open for the scrips chosen in the active market watch.
+''' The order entry the market watches open for the scrips chosen in them, the multi-leg order
+''' window of a scrip, and the market by price of a scrip.
 ''' </summary>
 Partial Class frmMDI
 
-#Region "Market watch"
-
-    ''' <summary>The user's market watches, to open one of them.</summary>
-    Private Sub mntMyMarketWatch_Click()
-        Dim lfrmList As New frmListMarketWatch()
-        lfrmList.Owner = Me
-        lfrmList.Show()
-    End Sub
-
-    ''' <summary>The user's default market watch.</summary>
-    Private Sub mntMyMarketWatchDef_Click()
-        If gobjUtilityLoginDetails IsNot Nothing AndAlso IsNumeric(gobjUtilityLoginDetails.DefaultMWID) Then
-            OpenMarketWatch(CInt(gobjUtilityLoginDetails.DefaultMWID), Text)
-        Else
-            mntMyMarketWatch_Click()
-        End If
-    End Sub
-
-    ''' <summary>The home screen is the default market watch.</summary>
-    Private Sub mntMyHome_Click()
-        mntMyMarketWatchDef_Click()
-    End Sub
-
-    ''' <summary>Several market watches: the list, where each one chosen opens its window.</summary>
-    Private Sub mntMultipleMw_Click()
-        mntMyMarketWatch_Click()
-    End Sub
-
-    ''' <summary>Adds a scrip to the active market watch.</summary>
-    Private Sub mntAddScript_Click()
-        AddNewScript(Nothing)
-    End Sub
-
-    ''' <summary>Adds a contract to the active market watch.</summary>
-    Private Sub mntAddContract_Click()
-        AddNewScript(Nothing)
-    End Sub
-
-    Private Sub mntDownloadTouchLineScripts_Click()
-        Dim lfrmDownload As New frmDownloadTouchLineScripts()
-        lfrmDownload.Owner = Me
-        lfrmDownload.Show()
-    End Sub
-
-    ''' <summary>Rolls the active market watch's contracts over: the download of their touchline.</summary>
-    Private Sub mntRollBack_Click()
-        mntDownloadTouchLineScripts_Click()
-    End Sub
-
-    Private Sub mntListFormula_Click()
-        OpenFormula(Nothing)
-    End Sub
-
-#End Region
-
 #Region "Order entry"
-
-    Private Sub mntBuy_Click()
-        CMBuyOrder(Nothing)
-    End Sub
-
-    Private Sub mntSell_Click()
-        CMSellOrder(Nothing)
-    End Sub
-
-    Private Sub mntBuyFNO_Click()
-        FNOBuyOrder(Nothing)
-    End Sub
-
-    Private Sub mntSellFNO_Click()
-        FNOSellOrder(Nothing)
-    End Sub
-
-    Private Sub mntBuyFast_Click()
-        FastBuyOrder(Nothing)
-    End Sub
-
-    Private Sub mntSellFast_Click()
-        FastSellOrder(Nothing)
-    End Sub
 
     ''' <summary>
     ''' The keys (token, exchange id, market id) of the scrips chosen in the active market watch:
@@ -112,8 +32,7 @@ Partial Class frmMDI
     ''' the cash order window, the others to the derivative one, or to the fast order panel when
     ''' fast order entry is set.
     ''' </summary>
-    Public Sub PlaceOrder(ByVal pstrBuySellIndicator As String, ByVal pstrMarketId As String, ByVal pobjEvent As KeyEventArgs,
-                          ByVal pblnIsDerivative As Boolean, ByVal pblnBestPrice As Boolean)
+    Public Sub PlaceOrderForScrips(ByVal pstrBuySellIndicator As String, ByVal pstrMarketId As String, ByVal pblnBestPrice As Boolean)
         Dim lobjOrders As New ArrayList
         For Each lstrKey As String In SelectedScripKeys()
             Dim larrKey As String() = Regex.Split(If(lstrKey, String.Empty), "[^0-9A-Za-z]+")
@@ -212,32 +131,6 @@ Partial Class frmMDI
         frmMultiLegOrderEntry.Activate()
     End Sub
 
-    ''' <summary>The odd lot order window: a new odd lot order, or the change of the one given.</summary>
-    Public Sub mntOddLots_Clicked(ByVal pintMode As Integer, ByVal pobjCashOrderInfo As OrderEntry.CashOrderInfo)
-        Dim lobjOrder As OrderEntry.CashOrderInfo = pobjCashOrderInfo
-        If lobjOrder Is Nothing Then
-            lobjOrder = DirectCast(NewOrder(String.Empty, CStr(MKT_EQUITY_VALUE), 0, BUY, False), OrderEntry.CashOrderInfo)
-            lobjOrder.BookType = ORDER_TYPE_ODDLOT_VALUE
-        End If
-        lobjOrder.Mode = pintMode
-        If objfrmCashFloatingOrder Is Nothing OrElse objfrmCashFloatingOrder.IsDisposed Then
-            objfrmCashFloatingOrder = New frmFloatingOrder
-            AddOwnedForm(objfrmCashFloatingOrder)
-        End If
-        objfrmFloatingOrder = objfrmCashFloatingOrder
-        If pintMode = OrderEntry.CashOrderEntry.MODES.Edit Then
-            objfrmFloatingOrder.EditOrder(lobjOrder)
-        Else
-            objfrmFloatingOrder.Addorder(New ArrayList From {lobjOrder})
-        End If
-        objfrmFloatingOrder.Activate()
-        objfrmFloatingOrder.SetFocusToControl()
-    End Sub
-
-    Private Sub mntAdd6A7A_Click()
-        Open6A_7AForm()
-    End Sub
-
     ''' <summary>The depth of one scrip in the market by price window, which subscribes to it.</summary>
     Public Sub ShowMarketByPrice(ByVal pstrExchangeId As String, ByVal pstrMarketId As String, ByVal pstrToken As String)
         If gfrmMarketByPrice Is Nothing OrElse gfrmMarketByPrice.IsDisposed Then
@@ -254,40 +147,5 @@ Partial Class frmMDI
 
 #End Region
 
-#Region "Auctions and exercise"
-
-    ''' <summary>The auctions of one exchange, listed to enter or change auction orders.</summary>
-    Private Sub OpenAuctions(ByVal pintExchangeId As Integer)
-        Dim lfrmAuctions As New frmListBSEEGRAuction()
-        lfrmAuctions.ExchangeId = pintExchangeId
-        lfrmAuctions.Owner = Me
-        lfrmAuctions.Show()
-    End Sub
-
-    Private Sub ZALVITROOrderMatching_Click()
-        OpenAuctions(EX_ZALVITRO_VALUE)
-    End Sub
-
-    Private Sub NSEOrderMatching_Click()
-        OpenAuctions(EX_NSE_VALUE)
-    End Sub
-
-    Private Sub EGROrderMatching_Click()
-        OpenAuctions(EX_ZALVITRO_VALUE)
-    End Sub
-
-    ''' <summary>An exercise of the options contract chosen in the active market watch.</summary>
-    Private Sub Exercisemenuitem_Click()
-        Dim lfrmExercise As New frmExercise()
-        lfrmExercise.Owner = Me
-        lfrmExercise.Show()
-    End Sub
-
-    ''' <summary>The exercises entered today.</summary>
-    Private Sub ListExercisemenuitem_Click()
-        OpenExercise(Nothing)
-    End Sub
-
-#End Region
 
 End Class

@@ -269,11 +269,11 @@ Partial Public Class frmMultiLegMW
     ''' Buy and sell differ only in the first argument passed to PlaceOrder.
     ''' </summary>
     Private Sub btnBuy_Click(ByVal sender As Object, ByVal e As EventArgs)
-        objMDIParent.objMainWindow.PlaceOrder(CInt(BUY_VALUE), CInt(MKT_EQUITY_VALUE), Nothing, False, False)
+        gfrmMDIMain.PlaceOrderForScrips(BUY_VALUE, MKT_EQUITY_VALUE, False)
     End Sub
 
     Private Sub btnSell_Click(ByVal sender As Object, ByVal e As EventArgs)
-        objMDIParent.objMainWindow.PlaceOrder(CInt(SELL_VALUE), CInt(MKT_EQUITY_VALUE), Nothing, False, False)
+        gfrmMDIMain.PlaceOrderForScrips(SELL_VALUE, MKT_EQUITY_VALUE, False)
     End Sub
 
     Private Sub btnShowMBp_Click(ByVal sender As Object, ByVal e As EventArgs)

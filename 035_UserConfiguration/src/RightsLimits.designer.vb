@@ -40,7 +40,7 @@ Partial Class RightsLimits
     Friend WithEvents lblRLType As GUI.cmpLabel
     Friend WithEvents lblRLBRID As GUI.cmpLabel
     Friend WithEvents lblSegment As GUI.cmpLabel
-    Friend WithEvents lblInstType As GUI.cmpLabel
+    Friend WithEvents lblInstrument As GUI.cmpLabel
     Friend WithEvents lblUSERLEVEL As GUI.cmpLabel
     Friend WithEvents lblExchange As GUI.cmpLabel
     Friend WithEvents lblStrikePrice As GUI.cmpLabel
@@ -49,10 +49,10 @@ Partial Class RightsLimits
     Friend WithEvents txtRLType As GUI.cmpTextbox
     Friend WithEvents lblOptionType As GUI.cmpLabel
     Friend WithEvents txtRLUserLevel As GUI.cmpTextbox
-    Friend WithEvents txtRLBRID As GUI.cmpTextbox
-    Friend WithEvents txtRLInstrumentName As GUI.cmpTextbox
-    Friend WithEvents txtRLStrikePrice As GUI.cmpTextbox
-    Friend WithEvents txtRLOptionType As GUI.cmpTextbox
+    Friend WithEvents txtBranchId As GUI.cmpTextbox
+    Friend WithEvents txtInstrumentName As GUI.cmpTextbox
+    Friend WithEvents txtStrikePrice As GUI.cmpTextbox
+    Friend WithEvents txtOptionType As GUI.cmpTextbox
     Friend WithEvents txtRLFIELD4 As GUI.cmpTextbox
     Friend WithEvents txtRLFIELD1 As GUI.cmpTextbox
     Friend WithEvents txtRLFIELD3 As GUI.cmpTextbox
@@ -76,7 +76,7 @@ Partial Class RightsLimits
     Friend WithEvents cboRLSegment As GUI.cmpCombobox
     Friend WithEvents cboRLCommInstType As GUI.cmpCombobox
     Friend WithEvents cboRLExchange As GUI.cmpCombobox
-    Friend WithEvents grpRLPermissions As GUI.cmpGroupBox
+    Friend WithEvents pnlPermissions As GUI.cmpGroupBox
     Friend WithEvents txtUSLOGINID As GUI.cmpTextbox
     Friend WithEvents txtRLGrossExposure As GUI.cmpTextbox
     Friend WithEvents txtRLTradeNetExposure As GUI.cmpTextbox
@@ -103,17 +103,17 @@ Partial Class RightsLimits
     Friend WithEvents lblRLBuyAmount As GUI.cmpLabel
     Friend WithEvents txtRLSeries As GUI.AutoCompleteTextBox
     Friend WithEvents lblSeries As GUI.cmpLabel
-    Friend WithEvents txtRLSymbol As GUI.cmpTextbox
+    Friend WithEvents txtSymbol As GUI.cmpTextbox
     Friend WithEvents lblSymbol As GUI.cmpLabel
-    Friend WithEvents txtRLSecurityGroup As GUI.cmpTextbox
+    Friend WithEvents txtGroupId As GUI.cmpTextbox
     Friend WithEvents lblSecurityGroup As GUI.cmpLabel
     Friend WithEvents pnlSecurity As GUI.cmpPanel
-    Friend WithEvents cmdCancel As GUI.cmpButton
-    Friend WithEvents btnSubmit As GUI.cmpButton
-    Friend WithEvents txtRLExpiryDate As GUI.cmpTextbox
-    Friend WithEvents btnFindSymbol As GUI.cmpButton
-    Friend WithEvents btnFindUser As GUI.cmpButton
-    Friend WithEvents lblLoginId As GUI.cmpLabel
+    Friend WithEvents btnCancel As GUI.cmpButton
+    Friend WithEvents btnSave As GUI.cmpButton
+    Friend WithEvents txtLngExpiryDate As GUI.cmpTextbox
+    Friend WithEvents btnSymbolSearch As GUI.cmpButton
+    Friend WithEvents btnSearchUser As GUI.cmpButton
+    Friend WithEvents lblUserID As GUI.cmpLabel
     Friend WithEvents lblBuyOutstandingAmount As GUI.cmpLabel
     Friend WithEvents lblGrossExposure As GUI.cmpLabel
     Friend WithEvents lblTradeNetExposure As GUI.cmpLabel
@@ -124,11 +124,11 @@ Partial Class RightsLimits
     Friend WithEvents optUserGroup As GUI.cmpRadioButton
     Friend WithEvents chkDefault As GUI.cmpCheckbox
     Friend WithEvents pnlSymbolSeries As GUI.cmpPanel
-    Friend WithEvents txtRLUSID As GUI.cmpTextbox
+    Friend WithEvents txtSearchId As GUI.cmpTextbox
     Friend WithEvents btnClearContract As GUI.cmpButton
-    Friend WithEvents txtUSBackOfficeId As GUI.cmpTextbox
+    Friend WithEvents txtBackOfficeId As GUI.cmpTextbox
     Friend WithEvents cboRLMarket As GUI.cmpCombobox
-    Friend WithEvents lblRLMarket As GUI.cmpLabel
+    Friend WithEvents lblMarket As GUI.cmpLabel
     Friend WithEvents lblRLMaxOrderValue As GUI.cmpLabel
     Friend WithEvents lbxRLOrderType As System.Windows.Forms.ListBox
     Friend WithEvents txtRLPFID As GUI.cmpTextbox
@@ -150,14 +150,143 @@ Partial Class RightsLimits
     Friend WithEvents lblRLPercentage As GUI.cmpLabel
     Friend WithEvents pnlRightsControls As GUI.cmpPanel
     Friend WithEvents lblPFName As GUI.cmpLabel
-    Friend WithEvents txtUSProfileId As GUI.cmpTextbox
+    Friend WithEvents txtProfileName As GUI.cmpTextbox
     Friend WithEvents btnProfileSearch As GUI.cmpButton
-    Friend WithEvents ctlContractSelector As ContractSelector.ContractSelector
+    Friend WithEvents txtBCSearch As ContractSelector.ContractSelector
 
     Friend WithEvents CmpCombobox1 As GUI.cmpCombobox
     Friend WithEvents CmpTextbox2 As GUI.cmpTextbox
-    Friend WithEvents cboUserProfileLevel As GUI.cmpCombobox
+    Friend WithEvents cmbAddNew As GUI.cmpCombobox
     Friend WithEvents pnlProfile As GUI.cmpPanel
     Friend WithEvents cboRLCategory As GUI.cmpCombobox
     Friend WithEvents lblCategory As GUI.cmpLabel
+
+    ' Controls the code of this page names that no designer part declared.
+    Friend WithEvents ContactSelectorUserCntrl As ContractSelector.ContractSelector
+    Friend WithEvents controlInsertContractSelector As ContractSelector.ContractSelector
+    Friend WithEvents objRightLimitBean As ContractSelector.ContractSelector
+    Friend WithEvents ucStocks As ContractSelector.ContractSelector
+    Friend WithEvents cboNetAmount As System.Windows.Forms.ComboBox
+    Friend WithEvents cboTotalOrdAmt As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbExchange As GUI.cmpCombobox
+    Friend WithEvents cmbRLExchange As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbMarket As GUI.cmpCombobox
+    Friend WithEvents cmbSegment As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbInstrtype As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbCategory As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbProductLevel As System.Windows.Forms.ComboBox
+    Friend WithEvents cboNetQty As System.Windows.Forms.ComboBox
+    Friend WithEvents cboRLCHN As System.Windows.Forms.ComboBox
+    Friend WithEvents cboRLInstrumentName As System.Windows.Forms.ComboBox
+    Friend WithEvents cboRLLanguages As System.Windows.Forms.ComboBox
+    Friend WithEvents cboRLSegGroup As System.Windows.Forms.ComboBox
+    Friend WithEvents cboRLSymbol As System.Windows.Forms.ComboBox
+    Friend WithEvents cboRLTradingDeal As System.Windows.Forms.ComboBox
+    Friend WithEvents cboRLValidTill As System.Windows.Forms.ComboBox
+    Friend WithEvents cbolevel2mkt As System.Windows.Forms.ComboBox
+    Friend WithEvents cbotransactiontype As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbBackOffices As GUI.cmpCombobox
+    Friend WithEvents cmbBuySell As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbContract As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbExpiryDate As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbInstrumentType As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbLevel As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbProductType As GUI.cmpCombobox
+    Friend WithEvents cmbSeries As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbStrikePrice As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbTradeGroup As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbrl_area_clearing As System.Windows.Forms.ComboBox
+    Friend WithEvents ctrlMultiOptionsSelection As System.Windows.Forms.Panel
+    Friend WithEvents gpboptcontract As System.Windows.Forms.GroupBox
+    Friend WithEvents chkAll As System.Windows.Forms.CheckBox
+    Friend WithEvents chkAllOrders As System.Windows.Forms.CheckBox
+    Friend WithEvents chkConfirmedPDF As System.Windows.Forms.CheckBox
+    Friend WithEvents chkEnforcedPDF As System.Windows.Forms.CheckBox
+    Friend WithEvents chkGeneratePDF As System.Windows.Forms.CheckBox
+    Friend WithEvents chkSentPDF As System.Windows.Forms.CheckBox
+    Friend WithEvents chkSignaturePDF As System.Windows.Forms.CheckBox
+    Friend WithEvents chkTemplatePDF As System.Windows.Forms.CheckBox
+    Friend WithEvents chkSpread As System.Windows.Forms.CheckBox
+    Friend WithEvents chkSubScript As System.Windows.Forms.CheckBox
+    Friend WithEvents chkboxRLIstLimitHoliday As System.Windows.Forms.CheckBox
+    Friend WithEvents chkboxRLIIndLimitHoliday As System.Windows.Forms.CheckBox
+    Friend WithEvents chkboxRLIIIndLimitHoliday As System.Windows.Forms.CheckBox
+    Friend WithEvents chkboxRLIVIndLimitHoliday As System.Windows.Forms.CheckBox
+    Friend WithEvents chkboxRLVIndLimitHoliday As System.Windows.Forms.CheckBox
+    Friend WithEvents chkboxRLVIIndLimitHoliday As System.Windows.Forms.CheckBox
+    Friend WithEvents chkboxRLVIIIndLimitHoliday As System.Windows.Forms.CheckBox
+    Friend WithEvents chkboxRLIXIndLimitHoliday As System.Windows.Forms.CheckBox
+    Friend WithEvents radRights As System.Windows.Forms.RadioButton
+    Friend WithEvents radRightsLimits As System.Windows.Forms.RadioButton
+    Friend WithEvents rdoRights As System.Windows.Forms.RadioButton
+    Friend WithEvents rdoLimits As System.Windows.Forms.RadioButton
+    Friend WithEvents rboExpress As System.Windows.Forms.RadioButton
+    Friend WithEvents rboLight As System.Windows.Forms.RadioButton
+    Friend WithEvents rboNormal As System.Windows.Forms.RadioButton
+    Friend WithEvents rboRush As System.Windows.Forms.RadioButton
+    Friend WithEvents rboSaveComplete As System.Windows.Forms.RadioButton
+    Friend WithEvents rboTrader As System.Windows.Forms.RadioButton
+    Friend WithEvents btnInclude As System.Windows.Forms.Button
+    Friend WithEvents cmdAccept As System.Windows.Forms.Button
+    Friend WithEvents lblBackOfficeId As System.Windows.Forms.Label
+    Friend WithEvents lblCategoryLimit As System.Windows.Forms.Label
+    Friend WithEvents lblProductLevel As System.Windows.Forms.Label
+    Friend WithEvents lstSeries As System.Windows.Forms.ListBox
+    Friend WithEvents lstSymbolSeries As System.Windows.Forms.ListBox
+    Friend WithEvents cmeDate As System.Windows.Forms.TextBox
+    Friend WithEvents txtAutoTickNo As System.Windows.Forms.TextBox
+    Friend WithEvents txtContractSizeMax As System.Windows.Forms.TextBox
+    Friend WithEvents txtContractSizeMin As System.Windows.Forms.TextBox
+    Friend WithEvents txtContractSymbol As System.Windows.Forms.TextBox
+    Friend WithEvents txtDispSP As System.Windows.Forms.TextBox
+    Friend WithEvents txtExchange As System.Windows.Forms.TextBox
+    Friend WithEvents txtExpiryDate As System.Windows.Forms.TextBox
+    Friend WithEvents txtInstrument As System.Windows.Forms.TextBox
+    Friend WithEvents txtInstrumentOpenPositionMax As System.Windows.Forms.TextBox
+    Friend WithEvents txtMPId As System.Windows.Forms.TextBox
+    Friend WithEvents txtMPName As System.Windows.Forms.TextBox
+    Friend WithEvents txtMaxAvgTickDepth As System.Windows.Forms.TextBox
+    Friend WithEvents txtMaxTickDepth As System.Windows.Forms.TextBox
+    Friend WithEvents txtOrderPercentOfTurnOver As System.Windows.Forms.TextBox
+    Friend WithEvents txtQuantityLimit As System.Windows.Forms.TextBox
+    Friend WithEvents txtValueLimit As System.Windows.Forms.TextBox
+    Friend WithEvents txtRLCorporateCpCodeLimit As System.Windows.Forms.TextBox
+    Friend WithEvents txtRLIndividualCpCodeLimit As System.Windows.Forms.TextBox
+    Friend WithEvents txtRLReportTimePeriod As System.Windows.Forms.TextBox
+    Friend WithEvents txtRLSessionExpeLimit As System.Windows.Forms.TextBox
+    Friend WithEvents txtSoda As System.Windows.Forms.TextBox
+    Friend WithEvents txtSpreadAmountLimit As System.Windows.Forms.TextBox
+    Friend WithEvents txtSpreadGTCO As System.Windows.Forms.TextBox
+    Friend WithEvents txtSpreadOneTimeUser As System.Windows.Forms.TextBox
+    Friend WithEvents txtSpreadPercentOfTurnOver As System.Windows.Forms.TextBox
+    Friend WithEvents txtSpreadVolumeLimit As System.Windows.Forms.TextBox
+    Friend WithEvents txtTotalOpenPositionMax As System.Windows.Forms.TextBox
+    Friend WithEvents txtTroutWhaleSpreads As System.Windows.Forms.TextBox
+    Friend WithEvents txtTurnoverAmountLimit As System.Windows.Forms.TextBox
+    Friend WithEvents txtTurnoverGTCO As System.Windows.Forms.TextBox
+    Friend WithEvents txtTurnoverOneTimeUser As System.Windows.Forms.TextBox
+    Friend WithEvents txtTurnoverVolumeLimit As System.Windows.Forms.TextBox
+    Friend WithEvents txtrlFixField As System.Windows.Forms.TextBox
+    Friend WithEvents txtrl_base_customer As System.Windows.Forms.TextBox
+    Friend WithEvents txtrl_branch_number As System.Windows.Forms.TextBox
+    Friend WithEvents txtrl_cash_balance_limit As System.Windows.Forms.TextBox
+    Friend WithEvents txtrl_risk_limit As System.Windows.Forms.TextBox
+    Friend WithEvents txtrl_staff_symbol_name As System.Windows.Forms.TextBox
+    Friend WithEvents txtrl_symbol As System.Windows.Forms.TextBox
+    Friend WithEvents txtrl_totalorderamount As System.Windows.Forms.TextBox
+    Friend WithEvents txtrl_unrealized_pl As System.Windows.Forms.TextBox
+    Friend WithEvents numrl_alert_limit As System.Windows.Forms.TextBox
+    Friend WithEvents numrl_approve_limit As System.Windows.Forms.TextBox
+    Friend WithEvents numrl_balance_limit As System.Windows.Forms.TextBox
+    Friend WithEvents numrl_cbottotalorderquantity As System.Windows.Forms.TextBox
+    Friend WithEvents numrl_collateral_percentage As System.Windows.Forms.TextBox
+    Friend WithEvents numrl_intraday_limit As System.Windows.Forms.TextBox
+    Friend WithEvents numrl_max_position_exposure_limit As System.Windows.Forms.TextBox
+    Friend WithEvents numrl_maximum_order_quantity As System.Windows.Forms.TextBox
+    Friend WithEvents numrl_maximum_order_value As System.Windows.Forms.TextBox
+    Friend WithEvents numrl_multiplier_limit As System.Windows.Forms.TextBox
+    Friend WithEvents numrl_net_amount_limit As System.Windows.Forms.TextBox
+    Friend WithEvents numrl_net_position_limit As System.Windows.Forms.TextBox
+    Friend WithEvents numrl_overnight_limit As System.Windows.Forms.TextBox
+    Friend WithEvents numrl_value_of_pledged_collateral As System.Windows.Forms.TextBox
 End Class

@@ -1383,6 +1383,306 @@ Partial Class TradingRights
         Me.Name = "TradingRights"
         Me.Size = New System.Drawing.Size(915, 482)
         Me.SkipOverride = True
+        '
+        'The controls the code of this page names that the layout above does not place; the
+        'permission boxes are those of gbTradingPermissions.
+        '
+        Me.cbCM = New System.Windows.Forms.ComboBox()
+        Me.cbCM.Name = "cbCM"
+        Me.cbCMBSE = New System.Windows.Forms.ComboBox()
+        Me.cbCMBSE.Name = "cbCMBSE"
+        Me.cbEMSExchange = New System.Windows.Forms.ComboBox()
+        Me.cbEMSExchange.Name = "cbEMSExchange"
+        Me.cbEMSMarket = New System.Windows.Forms.ComboBox()
+        Me.cbEMSMarket.Name = "cbEMSMarket"
+        Me.cbEMSSegment = New System.Windows.Forms.ComboBox()
+        Me.cbEMSSegment.Name = "cbEMSSegment"
+        Me.cbExchange = New System.Windows.Forms.ComboBox()
+        Me.cbExchange.Name = "cbExchange"
+        Me.cbFM = New System.Windows.Forms.ComboBox()
+        Me.cbFM.Name = "cbFM"
+        Me.cbFMBSE = New System.Windows.Forms.ComboBox()
+        Me.cbFMBSE.Name = "cbFMBSE"
+        Me.cbInstrument = New System.Windows.Forms.ComboBox()
+        Me.cbInstrument.Name = "cbInstrument"
+        Me.cbMarket = New System.Windows.Forms.ComboBox()
+        Me.cbMarket.Name = "cbMarket"
+        Me.cbMode = New System.Windows.Forms.ComboBox()
+        Me.cbMode.Name = "cbMode"
+        Me.cbProfileList = New System.Windows.Forms.ComboBox()
+        Me.cbProfileList.Name = "cbProfileList"
+        Me.cbSegment = New System.Windows.Forms.ComboBox()
+        Me.cbSegment.Name = "cbSegment"
+        Me.cbxCMIdTIFO = New System.Windows.Forms.ComboBox()
+        Me.cbxCMIdTIFO.Name = "cbxCMIdTIFO"
+        Me.cbxCheckLevelTIFO = New System.Windows.Forms.ComboBox()
+        Me.cbxCheckLevelTIFO.Name = "cbxCheckLevelTIFO"
+        Me.cbxClearingMemberTIFO = New System.Windows.Forms.ComboBox()
+        Me.cbxClearingMemberTIFO.Name = "cbxClearingMemberTIFO"
+        Me.cbxExIdTIFO = New System.Windows.Forms.ComboBox()
+        Me.cbxExIdTIFO.Name = "cbxExIdTIFO"
+        Me.cbxExchangeTIFO = New System.Windows.Forms.ComboBox()
+        Me.cbxExchangeTIFO.Name = "cbxExchangeTIFO"
+        Me.cbxSegmentCodeTIFO = New System.Windows.Forms.ComboBox()
+        Me.cbxSegmentCodeTIFO.Name = "cbxSegmentCodeTIFO"
+        Me.cbxSegmentIdTIFO = New System.Windows.Forms.ComboBox()
+        Me.cbxSegmentIdTIFO.Name = "cbxSegmentIdTIFO"
+        Me.cbxSegmentTIFO = New System.Windows.Forms.ComboBox()
+        Me.cbxSegmentTIFO.Name = "cbxSegmentTIFO"
+        Me.cbxSeriesTIFO = New System.Windows.Forms.ComboBox()
+        Me.cbxSeriesTIFO.Name = "cbxSeriesTIFO"
+        Me.cmbColorCode = New GUI.cmpCombobox()
+        Me.cmbColorCode.Name = "cmbColorCode"
+        Me.cmbDealer = New System.Windows.Forms.ComboBox()
+        Me.cmbDealer.Name = "cmbDealer"
+        Me.cmbInstrumentType = New System.Windows.Forms.ComboBox()
+        Me.cmbInstrumentType.Name = "cmbInstrumentType"
+        Me.cmbLowerStrikePrice = New GUI.cmpCombobox()
+        Me.cmbLowerStrikePrice.Name = "cmbLowerStrikePrice"
+        Me.cmbProfileProduct = New GUI.cmpCombobox()
+        Me.cmbProfileProduct.Name = "cmbProfileProduct"
+        Me.cmbProfileTargetCategory = New System.Windows.Forms.ComboBox()
+        Me.cmbProfileTargetCategory.Name = "cmbProfileTargetCategory"
+        Me.cmbProfileTargetExchange = New GUI.cmpCombobox()
+        Me.cmbProfileTargetExchange.Name = "cmbProfileTargetExchange"
+        Me.cmbProfileTargetGroup = New System.Windows.Forms.ComboBox()
+        Me.cmbProfileTargetGroup.Name = "cmbProfileTargetGroup"
+        Me.cmbProfileTargetMarket = New GUI.cmpCombobox()
+        Me.cmbProfileTargetMarket.Name = "cmbProfileTargetMarket"
+        Me.cmbProfileTargetProduct = New System.Windows.Forms.ComboBox()
+        Me.cmbProfileTargetProduct.Name = "cmbProfileTargetProduct"
+        Me.cmbProfileTargetSegment = New GUI.cmpCombobox()
+        Me.cmbProfileTargetSegment.Name = "cmbProfileTargetSegment"
+        Me.cmpOptionFilter = New System.Windows.Forms.ComboBox()
+        Me.cmpOptionFilter.Name = "cmpOptionFilter"
+        Me.cmbStrikePrice = New ContractSelector.ContractSelector()
+        Me.cmbStrikePrice.Name = "cmbStrikePrice"
+        Me.cMarket = New ContractSelector.ContractSelector()
+        Me.cMarket.Name = "cMarket"
+        Me.cntProfileTargetScript = New ContractSelector.ContractSelector()
+        Me.cntProfileTargetScript.Name = "cntProfileTargetScript"
+        Me.txtContractTIFO = New ContractSelector.ContractSelector()
+        Me.txtContractTIFO.Name = "txtContractTIFO"
+        Me.cmdLowerStrikePrice = New System.Windows.Forms.Button()
+        Me.cmdLowerStrikePrice.Name = "cmdLowerStrikePrice"
+        Me.cmdOK = New System.Windows.Forms.Button()
+        Me.cmdOK.Name = "cmdOK"
+        Me.cmdOTR = New System.Windows.Forms.Button()
+        Me.cmdOTR.Name = "cmdOTR"
+        Me.cmdProfileTarFetchBOID = New System.Windows.Forms.Button()
+        Me.cmdProfileTarFetchBOID.Name = "cmdProfileTarFetchBOID"
+        Me.cmdUpperStrikePrice = New GUI.cmpButton()
+        Me.cmdUpperStrikePrice.Name = "cmdUpperStrikePrice"
+        Me.butAccept = New System.Windows.Forms.Button()
+        Me.butAccept.Name = "butAccept"
+        Me.chkProdPerm = New System.Windows.Forms.CheckBox()
+        Me.chkProdPerm.Name = "chkProdPerm"
+        Me.dompProfTarget = New System.Windows.Forms.CheckBox()
+        Me.dompProfTarget.Name = "dompProfTarget"
+        Me.dtpProfileTarExpiry = New System.Windows.Forms.DateTimePicker()
+        Me.dtpProfileTarExpiry.Name = "dtpProfileTarExpiry"
+        Me.grpTradingRightsDetail = New System.Windows.Forms.GroupBox()
+        Me.grpTradingRightsDetail.Name = "grpTradingRightsDetail"
+        Me.grpLoader = Me.gbTradingPermissions
+        Me.tvPermissions = Me.gbTradingPermissions
+        Me.lblBasicReadOnlyClm1TxtBox = New System.Windows.Forms.Label()
+        Me.lblBasicReadOnlyClm1TxtBox.Name = "lblBasicReadOnlyClm1TxtBox"
+        Me.lblDailyReadOnlyTxtBox = New System.Windows.Forms.Label()
+        Me.lblDailyReadOnlyTxtBox.Name = "lblDailyReadOnlyTxtBox"
+        Me.lblGroup = New System.Windows.Forms.Label()
+        Me.lblGroup.Name = "lblGroup"
+        Me.lblProfileTargetExpDate = New System.Windows.Forms.Label()
+        Me.lblProfileTargetExpDate.Name = "lblProfileTargetExpDate"
+        Me.lblProfileTargetInstName = New System.Windows.Forms.Label()
+        Me.lblProfileTargetInstName.Name = "lblProfileTargetInstName"
+        Me.lblProfileTargetStrPrice = New System.Windows.Forms.Label()
+        Me.lblProfileTargetStrPrice.Name = "lblProfileTargetStrPrice"
+        Me.lblProfileTargetTargetScrip = New System.Windows.Forms.Label()
+        Me.lblProfileTargetTargetScrip.Name = "lblProfileTargetTargetScrip"
+        Me.lstRights = New System.Windows.Forms.ListBox()
+        Me.lstRights.Name = "lstRights"
+        Me.lvTradingRightRestrictions = New System.Windows.Forms.ListBox()
+        Me.lvTradingRightRestrictions.Name = "lvTradingRightRestrictions"
+        Me.rbProfile = New System.Windows.Forms.RadioButton()
+        Me.rbProfile.Name = "rbProfile"
+        Me.rdbAllStrikePrice = New GUI.cmpRadioButton()
+        Me.rdbAllStrikePrice.Name = "rdbAllStrikePrice"
+        Me.txtAccount = New System.Windows.Forms.TextBox()
+        Me.txtAccount.Name = "txtAccount"
+        Me.txtBackOfficeIdTIFO = New System.Windows.Forms.TextBox()
+        Me.txtBackOfficeIdTIFO.Name = "txtBackOfficeIdTIFO"
+        Me.txtDealerCode = New System.Windows.Forms.TextBox()
+        Me.txtDealerCode.Name = "txtDealerCode"
+        Me.txtExchange = New System.Windows.Forms.TextBox()
+        Me.txtExchange.Name = "txtExchange"
+        Me.txtExpiry = New System.Windows.Forms.TextBox()
+        Me.txtExpiry.Name = "txtExpiry"
+        Me.txtFrom = New System.Windows.Forms.TextBox()
+        Me.txtFrom.Name = "txtFrom"
+        Me.txtInstrument = New System.Windows.Forms.TextBox()
+        Me.txtInstrument.Name = "txtInstrument"
+        Me.txtLoginIdTIFO = New System.Windows.Forms.TextBox()
+        Me.txtLoginIdTIFO.Name = "txtLoginIdTIFO"
+        Me.txtOptionTypeMask = New System.Windows.Forms.TextBox()
+        Me.txtOptionTypeMask.Name = "txtOptionTypeMask"
+        Me.txtProfileIdTIFO = New System.Windows.Forms.TextBox()
+        Me.txtProfileIdTIFO.Name = "txtProfileIdTIFO"
+        Me.txtProfileNameTIFO = New System.Windows.Forms.TextBox()
+        Me.txtProfileNameTIFO.Name = "txtProfileNameTIFO"
+        Me.txtProfileNewBOID = New System.Windows.Forms.TextBox()
+        Me.txtProfileNewBOID.Name = "txtProfileNewBOID"
+        Me.txtProfileNewBankAcNo = New System.Windows.Forms.TextBox()
+        Me.txtProfileNewBankAcNo.Name = "txtProfileNewBankAcNo"
+        Me.txtProfileOldBOID = New System.Windows.Forms.TextBox()
+        Me.txtProfileOldBOID.Name = "txtProfileOldBOID"
+        Me.txtProfileOldBankAcNo = New System.Windows.Forms.TextBox()
+        Me.txtProfileOldBankAcNo.Name = "txtProfileOldBankAcNo"
+        Me.txtProfileTarNewBOID = New System.Windows.Forms.TextBox()
+        Me.txtProfileTarNewBOID.Name = "txtProfileTarNewBOID"
+        Me.txtProfileTarNewBankAcNo = New System.Windows.Forms.TextBox()
+        Me.txtProfileTarNewBankAcNo.Name = "txtProfileTarNewBankAcNo"
+        Me.txtProfileTarOldBOID = New System.Windows.Forms.TextBox()
+        Me.txtProfileTarOldBOID.Name = "txtProfileTarOldBOID"
+        Me.txtProfileTarOldBankAcNo = New System.Windows.Forms.TextBox()
+        Me.txtProfileTarOldBankAcNo.Name = "txtProfileTarOldBankAcNo"
+        Me.txtProfileTargetOldTraderId = New System.Windows.Forms.TextBox()
+        Me.txtProfileTargetOldTraderId.Name = "txtProfileTargetOldTraderId"
+        Me.txtProfileTargetScrip = New System.Windows.Forms.TextBox()
+        Me.txtProfileTargetScrip.Name = "txtProfileTargetScrip"
+        Me.txtSymbolTIFO = New System.Windows.Forms.TextBox()
+        Me.txtSymbolTIFO.Name = "txtSymbolTIFO"
+        Me.txtText = New System.Windows.Forms.TextBox()
+        Me.txtText.Name = "txtText"
+        Me.txtUserIdTIFO = New System.Windows.Forms.TextBox()
+        Me.txtUserIdTIFO.Name = "txtUserIdTIFO"
+        Me.txtUserMode = New System.Windows.Forms.TextBox()
+        Me.txtUserMode.Name = "txtUserMode"
+        Me.cmbExchange = New GUI.cmpCombobox()
+        Me.cmbExchange.Name = "cmbExchange"
+        Me.cmbSegment = New GUI.cmpCombobox()
+        Me.cmbSegment.Name = "cmbSegment"
+        Me.txtOptType = New GUI.cmpTextbox()
+        Me.txtOptType.Name = "txtOptType"
+        Me.txtStrikePrice = New GUI.cmpTextbox()
+        Me.txtStrikePrice.Name = "txtStrikePrice"
+        Me.txtInstrumentName = New GUI.cmpTextbox()
+        Me.txtInstrumentName.Name = "txtInstrumentName"
+        Me.txtOrderType = New GUI.cmpTextbox()
+        Me.txtOrderType.Name = "txtOrderType"
+        Me.txtBrokerId = New GUI.cmpTextbox()
+        Me.txtBrokerId.Name = "txtBrokerId"
+        Me.txtUserLevel = New GUI.cmpTextbox()
+        Me.txtUserLevel.Name = "txtUserLevel"
+        Me.txtSecurityGroup = New GUI.cmpTextbox()
+        Me.txtSecurityGroup.Name = "txtSecurityGroup"
+        Me.txtExpiryDate = New GUI.cmpTextbox()
+        Me.txtExpiryDate.Name = "txtExpiryDate"
+        Me.txtSymbol = New GUI.cmpTextbox()
+        Me.txtSymbol.Name = "txtSymbol"
+        Me.cmdClose = New GUI.cmpButton()
+        Me.cmdClose.Name = "cmdClose"
+        Me.cmbMarket = New GUI.cmpCombobox()
+        Me.cmbMarket.Name = "cmbMarket"
+        Me.ChkTradRightsAll = New GUI.cmpCheckbox()
+        Me.ChkTradRightsAll.Name = "ChkTradRightsAll"
+        Me.Controls.Add(Me.cbCM)
+        Me.Controls.Add(Me.cbCMBSE)
+        Me.Controls.Add(Me.cbEMSExchange)
+        Me.Controls.Add(Me.cbEMSMarket)
+        Me.Controls.Add(Me.cbEMSSegment)
+        Me.Controls.Add(Me.cbExchange)
+        Me.Controls.Add(Me.cbFM)
+        Me.Controls.Add(Me.cbFMBSE)
+        Me.Controls.Add(Me.cbInstrument)
+        Me.Controls.Add(Me.cbMarket)
+        Me.Controls.Add(Me.cbMode)
+        Me.Controls.Add(Me.cbProfileList)
+        Me.Controls.Add(Me.cbSegment)
+        Me.Controls.Add(Me.cbxCMIdTIFO)
+        Me.Controls.Add(Me.cbxCheckLevelTIFO)
+        Me.Controls.Add(Me.cbxClearingMemberTIFO)
+        Me.Controls.Add(Me.cbxExIdTIFO)
+        Me.Controls.Add(Me.cbxExchangeTIFO)
+        Me.Controls.Add(Me.cbxSegmentCodeTIFO)
+        Me.Controls.Add(Me.cbxSegmentIdTIFO)
+        Me.Controls.Add(Me.cbxSegmentTIFO)
+        Me.Controls.Add(Me.cbxSeriesTIFO)
+        Me.Controls.Add(Me.cmbColorCode)
+        Me.Controls.Add(Me.cmbDealer)
+        Me.Controls.Add(Me.cmbInstrumentType)
+        Me.Controls.Add(Me.cmbLowerStrikePrice)
+        Me.Controls.Add(Me.cmbProfileProduct)
+        Me.Controls.Add(Me.cmbProfileTargetCategory)
+        Me.Controls.Add(Me.cmbProfileTargetExchange)
+        Me.Controls.Add(Me.cmbProfileTargetGroup)
+        Me.Controls.Add(Me.cmbProfileTargetMarket)
+        Me.Controls.Add(Me.cmbProfileTargetProduct)
+        Me.Controls.Add(Me.cmbProfileTargetSegment)
+        Me.Controls.Add(Me.cmpOptionFilter)
+        Me.Controls.Add(Me.cmbStrikePrice)
+        Me.Controls.Add(Me.cMarket)
+        Me.Controls.Add(Me.cntProfileTargetScript)
+        Me.Controls.Add(Me.txtContractTIFO)
+        Me.Controls.Add(Me.cmdLowerStrikePrice)
+        Me.Controls.Add(Me.cmdOK)
+        Me.Controls.Add(Me.cmdOTR)
+        Me.Controls.Add(Me.cmdProfileTarFetchBOID)
+        Me.Controls.Add(Me.cmdUpperStrikePrice)
+        Me.Controls.Add(Me.butAccept)
+        Me.Controls.Add(Me.chkProdPerm)
+        Me.Controls.Add(Me.dompProfTarget)
+        Me.Controls.Add(Me.dtpProfileTarExpiry)
+        Me.Controls.Add(Me.grpTradingRightsDetail)
+        Me.Controls.Add(Me.lblBasicReadOnlyClm1TxtBox)
+        Me.Controls.Add(Me.lblDailyReadOnlyTxtBox)
+        Me.Controls.Add(Me.lblGroup)
+        Me.Controls.Add(Me.lblProfileTargetExpDate)
+        Me.Controls.Add(Me.lblProfileTargetInstName)
+        Me.Controls.Add(Me.lblProfileTargetStrPrice)
+        Me.Controls.Add(Me.lblProfileTargetTargetScrip)
+        Me.Controls.Add(Me.lstRights)
+        Me.Controls.Add(Me.lvTradingRightRestrictions)
+        Me.Controls.Add(Me.rbProfile)
+        Me.Controls.Add(Me.rdbAllStrikePrice)
+        Me.Controls.Add(Me.txtAccount)
+        Me.Controls.Add(Me.txtBackOfficeIdTIFO)
+        Me.Controls.Add(Me.txtDealerCode)
+        Me.Controls.Add(Me.txtExchange)
+        Me.Controls.Add(Me.txtExpiry)
+        Me.Controls.Add(Me.txtFrom)
+        Me.Controls.Add(Me.txtInstrument)
+        Me.Controls.Add(Me.txtLoginIdTIFO)
+        Me.Controls.Add(Me.txtOptionTypeMask)
+        Me.Controls.Add(Me.txtProfileIdTIFO)
+        Me.Controls.Add(Me.txtProfileNameTIFO)
+        Me.Controls.Add(Me.txtProfileNewBOID)
+        Me.Controls.Add(Me.txtProfileNewBankAcNo)
+        Me.Controls.Add(Me.txtProfileOldBOID)
+        Me.Controls.Add(Me.txtProfileOldBankAcNo)
+        Me.Controls.Add(Me.txtProfileTarNewBOID)
+        Me.Controls.Add(Me.txtProfileTarNewBankAcNo)
+        Me.Controls.Add(Me.txtProfileTarOldBOID)
+        Me.Controls.Add(Me.txtProfileTarOldBankAcNo)
+        Me.Controls.Add(Me.txtProfileTargetOldTraderId)
+        Me.Controls.Add(Me.txtProfileTargetScrip)
+        Me.Controls.Add(Me.txtSymbolTIFO)
+        Me.Controls.Add(Me.txtText)
+        Me.Controls.Add(Me.txtUserIdTIFO)
+        Me.Controls.Add(Me.txtUserMode)
+        Me.Controls.Add(Me.cmbExchange)
+        Me.Controls.Add(Me.cmbSegment)
+        Me.Controls.Add(Me.txtOptType)
+        Me.Controls.Add(Me.txtStrikePrice)
+        Me.Controls.Add(Me.txtInstrumentName)
+        Me.Controls.Add(Me.txtOrderType)
+        Me.Controls.Add(Me.txtBrokerId)
+        Me.Controls.Add(Me.txtUserLevel)
+        Me.Controls.Add(Me.txtSecurityGroup)
+        Me.Controls.Add(Me.txtExpiryDate)
+        Me.Controls.Add(Me.txtSymbol)
+        Me.Controls.Add(Me.cmdClose)
+        Me.Controls.Add(Me.cmbMarket)
+        Me.Controls.Add(Me.ChkTradRightsAll)
         Me.gbTradingPermissions.ResumeLayout(False)
         Me.gbTradingPermissions.PerformLayout()
         Me.pnlExclusion.ResumeLayout(False)

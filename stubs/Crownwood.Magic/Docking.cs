@@ -15,6 +15,9 @@ namespace Crownwood.Magic.Docking
     {
         public Content(DockingManager manager) { Manager = manager; }
         public DockingManager Manager { get; private set; }
+        public DockingManager DockingManager { get { return Manager; } }
+        /// <summary>The auto-hide strip holding the content; no content is ever auto-hidden here.</summary>
+        public AutoHidePanel AutoHidePanel { get; set; }
         public Control Control { get; set; }
         public string Title { get; set; }
         public string FullTitle { get; set; }
@@ -41,8 +44,6 @@ namespace Crownwood.Magic.Docking
         public event System.Action<Content, System.ComponentModel.CancelEventArgs> ContentHiding;
         public event System.Action<Menus.PopupMenu, System.ComponentModel.CancelEventArgs> ContextMenu;
         public bool AutoResize { get; set; }
-        /// <summary>Shows the control of every content.</summary>
-        public void ShowAllContents() { foreach (var content in Contents) if (content.Control != null) content.Control.Visible = true; }
         public ContainerControl Container { get; private set; }
         /// <summary>The control that fills what the docked contents leave free.</summary>
         public Control InnerControl { get; set; }
@@ -50,6 +51,7 @@ namespace Crownwood.Magic.Docking
         public Color BackColor { get; set; }
         public Color ActiveTextColor { get; set; }
         public Color InactiveTextColor { get; set; }
+
 
         /// <summary>Docks the content's control on the side its state names, at its display size.</summary>
         public WindowContent AddContentWithState(Content content, State state)
@@ -76,6 +78,42 @@ namespace Crownwood.Magic.Docking
             if (control.Parent != Container) Container.Controls.Add(control);
             if (InnerControl != null) { InnerControl.Dock = DockStyle.Fill; InnerControl.BringToFront(); }
         }
+
+        /// <summary>Shows, or hides, the controls of every content.</summary>
+        public void ShowAllContents() { foreach (Content content in Contents) if (content.Control != null) content.Control.Visible = true; }
+        public void HideAllContents() { foreach (Content content in Contents) if (content.Control != null) content.Control.Visible = false; }
+    }
+
+    /// <summary>The strip on a side of the container from which auto-hidden contents slide in.</summary>
+    public class AutoHidePanel
+    {
+        /// <summary>Shows the content's control.</summary>
+        public void BringContentIntoView(Content content)
+        {
+            if (content.Control != null) { content.Control.Visible = true; content.Control.BringToFront(); }
+        }
+    }
+
+    /// <summary>Puts a content back docked on the side it names.</summary>
+    public class RestoreAutoHideState
+    {
+        private readonly State mState;
+        private readonly Content mContent;
+        public RestoreAutoHideState(State state, Content content) { mState = state; mContent = content; }
+
+        public void PerformRestore(DockingManager manager)
+        {
+            if (mContent.Control != null) mContent.Control.Visible = true;
+            manager.AddContentWithState(mContent, mState);
+        }
+    }
+}
+
+namespace Crownwood.Magic.Menus
+{
+    /// <summary>The docking manager's context menu.</summary>
+    public class PopupMenu
+    {
     }
 }
 
@@ -84,8 +122,3 @@ namespace Crownwood.Magic.Common
     public enum VisualStyle { IDE, Plain }
 }
 
-namespace Crownwood.Magic.Menus
-{
-    /// <summary>The docking context menu, which the stand-in does not show.</summary>
-    public class PopupMenu { }
-}

@@ -10,10 +10,13 @@ using static CommonFrontEnd.Common.Enumerations.Order;
 using CommonFrontEnd.Model.Admin;
 using CommonFrontEnd.Model.Trade;
 using Utilities;
+using CommonFunctions = CommonFrontEnd.Common.CommonFunctions;
 using static CommonFrontEnd.Common.Enumerations;
 
 namespace CommonFrontEnd.SharedMemories
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using DataManager = MarketWatch.Shared.SessionData;
     public static partial class MasterSharedMemory
     {
         /// <summary>

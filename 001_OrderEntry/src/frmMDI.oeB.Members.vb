@@ -3,12 +3,7 @@
 ''' </summary>
 Partial Class frmMDI
 
-    Friend Const OpenNetPosition As String = "OpenNetPosition"
-
-    Friend Const OpenOrderList As String = "OpenOrderList"
-
-    Friend Const ShowMarketMovement As String = "ShowMarketMovement"
-
+    ''' <summary>The timer of the terminal lock, which the market watch restarts on activity.</summary>
     Friend WithEvents tmrLock As New System.Windows.Forms.Timer
 
 End Class

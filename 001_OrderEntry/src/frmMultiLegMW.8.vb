@@ -172,10 +172,10 @@ Partial Public Class frmMultiLegMW
             Dim intRowCount As Integer = mainWindow.dataGridViewInVM.SelectedItems.Count
             If lLegCount = 1 Then
                 For i As Int16 = 0 To intRowCount - 1
-                    objstrWholeParam.Append((mainWindow.dataGridViewInVM.SelectedItems.Item(i).Token0 + Constants.General.FS))
-                    objstrWholeParam.Append(mainWindow.dataGridViewInVM.SelectedItems.Item(i).Exchange0 + Constants.General.FS)
+                    objstrWholeParam.Append((mainWindow.dataGridViewInVM.SelectedItems.Item(i).Token0 + Constants.ScripKey.FS))
+                    objstrWholeParam.Append(mainWindow.dataGridViewInVM.SelectedItems.Item(i).Exchange0 + Constants.ScripKey.FS)
                     objstrWholeParam.Append(mainWindow.dataGridViewInVM.SelectedItems.Item(i).Market0)
-                    objstrWholeParam.Append(Constants.General.RS)
+                    objstrWholeParam.Append(Constants.ScripKey.RS)
                 Next
             Else
                 For i As Int16 = 0 To intRowCount - 1
@@ -193,10 +193,10 @@ Partial Public Class frmMultiLegMW
                         Dim pexchange0 As System.Reflection.PropertyInfo = selectedModelType.GetProperty(fn.EXC + (j Mod lLegCount).ToString)
                         Dim pmarket0 As System.Reflection.PropertyInfo = selectedModelType.GetProperty(fn.MKT + (j Mod lLegCount).ToString)
 
-                        objstrWholeParam.Append((ptoken0.GetValue(selectedModel).ToString & Constants.General.FS))
-                        objstrWholeParam.Append((pexchange0.GetValue(selectedModel).ToString & Constants.General.FS))
+                        objstrWholeParam.Append((ptoken0.GetValue(selectedModel).ToString & Constants.ScripKey.FS))
+                        objstrWholeParam.Append((pexchange0.GetValue(selectedModel).ToString & Constants.ScripKey.FS))
                         objstrWholeParam.Append(pmarket0.GetValue(selectedModel).ToString)
-                        objstrWholeParam.Append(Constants.General.RS)
+                        objstrWholeParam.Append(Constants.ScripKey.RS)
                     Next
                 Next
             End If
@@ -373,17 +373,17 @@ Partial Public Class frmMultiLegMW
                 ' between fields and RS after each key.
                 Dim count As Integer = CInt(objRecordHelper.getField(0, 2))
                 For ctr As Integer = 1 To count
-                    objstrWholeParam.Append(objRecordHelper.getField(ctr, 4) & Constants.General.FS)
-                    objstrWholeParam.Append(objRecordHelper.getField(ctr, 2) & Constants.General.FS)
-                    objstrWholeParam.Append(objRecordHelper.getField(ctr, 3) & Constants.General.RS)
+                    objstrWholeParam.Append(objRecordHelper.getField(ctr, 4) & Constants.ScripKey.FS)
+                    objstrWholeParam.Append(objRecordHelper.getField(ctr, 2) & Constants.ScripKey.FS)
+                    objstrWholeParam.Append(objRecordHelper.getField(ctr, 3) & Constants.ScripKey.RS)
                 Next
             Else
                 Dim start As Integer = CInt(objRecordHelper.getField(2, 2)) + 4
                 Dim [stop] As Integer = CInt(objRecordHelper.getField(2, 2)) + 3 + CInt(objRecordHelper.getField((CInt(objRecordHelper.getField(2, 2)) + 3), 2))
                 For ctr As Integer = start To [stop]
-                    objstrWholeParam.Append(objRecordHelper.getField(ctr, 4) & Constants.General.FS)
-                    objstrWholeParam.Append(objRecordHelper.getField(ctr, 2) & Constants.General.FS)
-                    objstrWholeParam.Append(objRecordHelper.getField(ctr, 3) & Constants.General.RS)
+                    objstrWholeParam.Append(objRecordHelper.getField(ctr, 4) & Constants.ScripKey.FS)
+                    objstrWholeParam.Append(objRecordHelper.getField(ctr, 2) & Constants.ScripKey.FS)
+                    objstrWholeParam.Append(objRecordHelper.getField(ctr, 3) & Constants.ScripKey.RS)
                 Next
             End If
 
@@ -431,10 +431,10 @@ Partial Public Class frmMultiLegMW
             ' maps both exchange and market through ExchangeMapping.
             If lLegCount = 1 Then
                 For i As Int32 = 0 To mainApp.objTouchlineForm.mainWindow.objMKtWatchVM.ObjTouchlineDataCollection.Count - 1
-                    objstrWholeParam.Append(mainApp.objTouchlineForm.mainWindow.objMKtWatchVM.ObjTouchlineDataCollection(i).MWRFToken0 & Constants.General.FS)
-                    objstrWholeParam.Append(mainApp.objTouchlineForm.mainWindow.objMKtWatchVM.ObjTouchlineDataCollection(i).MWRFExchange0 & Constants.General.FS)
+                    objstrWholeParam.Append(mainApp.objTouchlineForm.mainWindow.objMKtWatchVM.ObjTouchlineDataCollection(i).MWRFToken0 & Constants.ScripKey.FS)
+                    objstrWholeParam.Append(mainApp.objTouchlineForm.mainWindow.objMKtWatchVM.ObjTouchlineDataCollection(i).MWRFExchange0 & Constants.ScripKey.FS)
                     objstrWholeParam.Append(mainApp.ExchangeMapping.GetMarketId(mainApp.objTouchlineForm.mainWindow.objMKtWatchVM.ObjTouchlineDataCollection(i).Market0))
-                    objstrWholeParam.Append(Constants.General.RS)
+                    objstrWholeParam.Append(Constants.ScripKey.RS)
                 Next
             Else
                 For i As Int32 = 0 To mainApp.objTouchlineForm.mainWindow.objMKtWatchVM.ObjTouchlineDataCollection.Count - 1
@@ -448,10 +448,10 @@ Partial Public Class frmMultiLegMW
                         Dim pexchange0 As System.Reflection.PropertyInfo = selectedModelType.GetProperty(fn.EXC + j.ToString)
                         Dim pmarket0 As System.Reflection.PropertyInfo = selectedModelType.GetProperty(fn.MKT + j.ToString)
 
-                        objstrWholeParam.Append((ptoken0.GetValue(selectedModel).ToString & Constants.General.FS))
-                        objstrWholeParam.Append((mainApp.ExchangeMapping.GetExchangeId(pexchange0.GetValue(selectedModel).ToString) & Constants.General.FS))
+                        objstrWholeParam.Append((ptoken0.GetValue(selectedModel).ToString & Constants.ScripKey.FS))
+                        objstrWholeParam.Append((mainApp.ExchangeMapping.GetExchangeId(pexchange0.GetValue(selectedModel).ToString) & Constants.ScripKey.FS))
                         objstrWholeParam.Append(mainApp.ExchangeMapping.GetMarketId(pmarket0.GetValue(selectedModel).ToString))
-                        objstrWholeParam.Append(Constants.General.RS)
+                        objstrWholeParam.Append(Constants.ScripKey.RS)
                     Next
                 Next
             End If
@@ -479,7 +479,7 @@ Partial Public Class frmMultiLegMW
         Dim strKey As String = Constants.General.EMPTY_STRING
         If lLegCount = 1 Then
             If mainWindow.objMKtWatchVM.dataGrid.SelectedItem IsNot Nothing AndAlso selectedModel.Token0 IsNot Nothing Then
-                strKey = selectedModel.Token0 & Constants.General.FS & mainApp.ExchangeMapping.GetExchangeId(selectedModel.Exchange0) & Constants.General.FS & mainApp.ExchangeMapping.GetMarketId(selectedModel.Market0)
+                strKey = selectedModel.Token0 & Constants.ScripKey.FS & mainApp.ExchangeMapping.GetExchangeId(selectedModel.Exchange0) & Constants.ScripKey.FS & mainApp.ExchangeMapping.GetMarketId(selectedModel.Market0)
             End If
         Else
             If mainWindow.objMKtWatchVM.dataGrid.SelectedItem IsNot Nothing Then
@@ -488,7 +488,7 @@ Partial Public Class frmMultiLegMW
                     Dim ptoken0 As System.Reflection.PropertyInfo = selectedModelType.GetProperty(fn.ACT + i.ToString)
                     Dim pexchange0 As System.Reflection.PropertyInfo = selectedModelType.GetProperty(fn.EXC + i.ToString)
                     Dim pmarket0 As System.Reflection.PropertyInfo = selectedModelType.GetProperty(fn.MKT + i.ToString)
-                    strKey = strKey & ptoken0.GetValue(selectedModel).ToString & Constants.General.FS & mainApp.ExchangeMapping.GetExchangeId(pexchange0.GetValue(selectedModel).ToString) & Constants.General.FS & mainApp.ExchangeMapping.GetMarketId(pmarket0.GetValue(selectedModel).ToString) & Constants.General.RS
+                    strKey = strKey & ptoken0.GetValue(selectedModel).ToString & Constants.ScripKey.FS & mainApp.ExchangeMapping.GetExchangeId(pexchange0.GetValue(selectedModel).ToString) & Constants.ScripKey.FS & mainApp.ExchangeMapping.GetMarketId(pmarket0.GetValue(selectedModel).ToString) & Constants.ScripKey.RS
                 Next
             End If
         End If

@@ -3,13 +3,11 @@ using System;
 namespace Constants
 {
     /// <summary>
-    /// The constants the market watch and order entry screens read as Constants.X: separators of
-    /// scrip keys (FS between a key's fields, RS between keys), formats and texts.
+    /// The constants the market watch and order entry screens read as Constants.X: separators,
+    /// formats and texts.
     /// </summary>
     public static partial class General
     {
-        public const String FS = "^";
-        public const String RS = "~";
         public const String keySeperator = "^";
         public const String RequestParameterValueSeparator = "|";
         public const String NUMBER_DECIMALSEPARATOR = ".";
@@ -28,6 +26,13 @@ namespace Constants
         public const String SCRIP_ALREADY_SELECTED3 = "SCRIP_ALREADY_SELECTED3";
         public const String ADD_ITEM_MSG_NAME = "ADD_ITEM_MSG_NAME";
         public const String ERR_FETCH_CPCODES = "ERR_FETCH_CPCODES";
+    }
+
+    /// <summary>Separators of scrip keys: FS between a key's token, exchange and market, RS between keys.</summary>
+    public static class ScripKey
+    {
+        public const String FS = "^";
+        public const String RS = "~";
     }
 
     /// <summary>Texts and separators of the multi-leg market watch's messages.</summary>
@@ -77,7 +82,7 @@ namespace Constants
     }
 
     /// <summary>String.Format patterns of prices.</summary>
-    public static class Formatting
+    public static partial class Formatting
     {
         public const String DECIMAL_FORMAT_CURRENCY = "{0:0.0000}";
         public const String DECIMAL_FORMAT_CURRENCY_4D = "{0:0.0000}";
@@ -159,16 +164,6 @@ namespace Constants
     {
         public const String AllOrNone = "AON";
         public const String HeldInPool = "HIP";
-    }
-
-    public static class AppConstants
-    {
-        public const String CDS_DEFAULT_VOLUME = "1";
-    }
-
-    public static class Delimiter
-    {
-        public const String DELIMETER_HASH = "#";
     }
 
     public static class Exceptional

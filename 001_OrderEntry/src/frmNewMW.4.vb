@@ -268,11 +268,11 @@ Partial Public Class frmNewMW
     End Sub
 
     Private Sub mntBuy_Click(sender As Object, e As EventArgs) Handles mntBuy.Click
-        gfrmMDIMain.PlaceOrder(BUY_VALUE, MKT_EQUITY_VALUE, Nothing, False, False)
+        gfrmMDIMain.PlaceOrderForScrips(BUY_VALUE, MKT_EQUITY_VALUE, False)
     End Sub
 
     Private Sub mntSell_Click(sender As Object, e As EventArgs) Handles mntSell.Click
-        gfrmMDIMain.PlaceOrder(SELL_VALUE, MKT_EQUITY_VALUE, Nothing, False, False)
+        gfrmMDIMain.PlaceOrderForScrips(SELL_VALUE, MKT_EQUITY_VALUE, False)
     End Sub
 
     Private Sub mntMBP_Click(sender As Object, e As EventArgs) Handles mntMBP.Click

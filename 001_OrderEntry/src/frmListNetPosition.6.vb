@@ -111,7 +111,7 @@ Partial Public Class frmListNetPosition
 
                     If Not FromNetPosMenuClick Then
                         If globalsub.NSEFOIsEntitled Then
-                            Dim objScreenParameterDetails As globalsub.ScreenParameterDetails = GetRequestData()
+                            Dim objScreenParameterDetails As ScreenParameterDetails = GetRequestData()
                             ' The request is sent only when CheckWhetherRespinserequired returns
                             ' False.
                             If Not globalsub.CheckWhetherRespinserequired(objScreenParameterDetails) Then
@@ -190,9 +190,9 @@ Partial Public Class frmListNetPosition
         End If
     End Sub
 
-    Private Function GetRequestData() As globalsub.ScreenParameterDetails
-        Dim pobjScreenData As globalsub.ScreenParameterDetails
-        pobjScreenData = New globalsub.ScreenParameterDetails
+    Private Function GetRequestData() As ScreenParameterDetails
+        Dim pobjScreenData As ScreenParameterDetails
+        pobjScreenData = New ScreenParameterDetails
 
         If cmbExch.Text.Trim = COMB_SELECT_ALL_EXCH_TXT Then
             pobjScreenData.SetScreenId(ScreenConstants.SCREEN_LIST_NETPOSITION_CONSOLIDATED)

@@ -96,7 +96,7 @@ Partial Class frmListTopGainers
         Me.ctlInheritedList.DisableRightClick = False
         Me.ctlInheritedList.Dock = System.Windows.Forms.DockStyle.Fill
         Me.ctlInheritedList.FetchNSaveToZALRORO = False
-        Me.ctlInheritedList.Font = New System.Drawing.Font(UserConfiguration.UserSetting.FontName(), 11.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Pixel, CType(0, Byte))
+        Me.ctlInheritedList.Font = New System.Drawing.Font(a.fn.큓(), 11.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Pixel, CType(0, Byte))
         Me.ctlInheritedList.ForeColor = System.Drawing.Color.Black
         Me.ctlInheritedList.FullRowSelect = True
         Me.ctlInheritedList.GridLines = True
@@ -370,7 +370,7 @@ Partial Class frmListTopGainers
         Me.CboTop.Font = New System.Drawing.Font("Verdana", 8.25!)
         Me.CboTop.ForeColor = System.Drawing.SystemColors.ControlText
         Me.CboTop.IS_ReadOnly = False
-        Me.CboTop.Items.AddRange(New Object() {"", Constants.TopCriteria.CRITERIA_TOP_VALUE, Constants.TopCriteria.CRITERIA_BOTTOM_VALUE, Constants.TopCriteria.CRITERIA_HIGH52WK_VALUE, Constants.TopCriteria.CRITERIA_LOW52WK_VALUE, Constants.TopCriteria.CRITERIA_MIN_TURNOVER_VALUE, Constants.TopCriteria.CRITERIA_MAX_TURNOVER_VALUE, Constants.TopCriteria.CRITERIA_MIN_VOLUME_VALUE, Constants.TopCriteria.CRITERIA_MAX_VOLUME_VALUE, Constants.TopCriteria.CRITERIA_MIN_VOLUME_SPURT_VALUE, Constants.TopCriteria.CRITERIA_MAX_VOLUME_SPURT_VALUE, Constants.TopCriteria.CRITERIA_MIN_TURNOVER_SPURT_VALUE})
+        Me.CboTop.Items.AddRange(New Object() {"", a.fn.퀐퀘(), a.fn.큰큡(), a.fn.큖퀷(), a.fn.퀐큓(), a.fn.큖큨(), a.fn.큖큜(), a.fn.퀐퀀(), a.fn.퀝큜(), a.fn.퀟퀇(), a.fn.큖퀰(), a.fn.큖큊()})
         Me.CboTop.Location = New System.Drawing.Point(83, 81)
         Me.CboTop.Name = "CboTop"
         Me.CboTop.Size = New System.Drawing.Size(135, 21)

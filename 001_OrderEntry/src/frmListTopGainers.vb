@@ -30,6 +30,8 @@ Public Class frmListTopGainers
         SIZE
     End Enum
     Dim arrHistoricalColumns As ArrayList = New ArrayList()
+    ''' <summary>Nothing sets these: the saved column layout is always re-applied after a resize.</summary>
+    Private Shared mblnReachedMarketClosingTime, mblnIsAfterHour As Boolean
     Dim _arrFields As String()
 
     ''' <summary>
@@ -66,24 +68,24 @@ Public Class frmListTopGainers
 
     Private Sub FillDropDowns()
 
-        helper.FillExchangeCombo(cboExchange, True)
-        helper.FillMarketCombo(cboMarket, True)
-        helper.FillSegmentCombo(cboSegment, True, False)
+        gobjUtilityEMS.FillExchangeCombo(cboExchange, True)
+        gobjUtilityEMS.FillMarketCombo(cboMarket, True)
+        gobjUtilityEMS.FillSegmentCombo(cboSegment, True, False)
 
         'Set the exchange from that stored in user config
-        helper.SetExchangeId(cboExchange, helper.GetExchangeId(UserConfig.CurrentExchange))
+        gobjUtilityEMS.SetExchangeId(cboExchange, gobjUtilityEMS.GetExchangeId(Constants.General.EX_ZALVITRO_VALUE))
     End Sub
     Private Sub frmListTopGainers_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ctlInheritedList.ScreenId = Constants.ScreenConstants.SCREEN_LIST_TOPGAINERS
         FillListView()
         lblGroupSeries.Visible = False
         cboGroupSeries.Visible = False
-        CboTop.SelectedIndex = CboTop.FindString(Constants.TopCriteria.CRITERIA_HIGH52WK_VALUE)
+        CboTop.SelectedIndex = CboTop.FindString(a.fn.큖퀷())
 
-        ConfigureWindow(Me, pnlSearch, "Top Gainers and Loosers", 3, ctlInheritedList, dockmanger)
+        큕.퀭.큕(Me, pnlSearch, "Top Gainers and Loosers", 3, ctlInheritedList, dockmanger)
         cboGroupSeries.SelectedValue = 0
-        tbhigh.Text = Constants.BLANK_VALUE
-        tbLow.Text = Constants.BLANK_VALUE
+        tbhigh.Text = Constants.General.EMPTY
+        tbLow.Text = Constants.General.EMPTY
     End Sub
     Private Sub btnFind_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnFind.Click
         FillListView()
@@ -95,40 +97,40 @@ Public Class frmListTopGainers
     Private Sub ctlInheritedList_ColumnResizePositionComplete() Handles ctlInheritedList.ColumnResizePositionComplete
 
         ' The saved layout is re-applied after a resize or reorder only during market hours.
-        If Not UserConfig.ReachedMarketClosingTime AndAlso Not UserConfig.IsAfterHour Then
+        If Not mblnReachedMarketClosingTime AndAlso Not mblnIsAfterHour Then
             SaveMaxHistoricalColumns()
         End If
 
     End Sub
     Private Sub cboExchange_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboExchange.SelectedIndexChanged
-        helper.OnExchangesChanged(cboExchange, cboMarket, cboSegment, False, Nothing, False)
+        gobjUtilityEMS.OnExchangesChanged(cboExchange, cboMarket, cboSegment, False, Nothing, False)
     End Sub
 
     Private Sub cboMarket_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboMarket.SelectedIndexChanged
-        helper.OnMarketChanged(cboExchange, cboMarket, cboSegment, False, Nothing, False)
+        gobjUtilityEMS.OnMarketChanged(cboExchange, cboMarket, cboSegment, False, Nothing, False)
         cboGroupSeries.DataSource = Nothing
         ' The old series list is cleared first so a non-equity market never shows a stale list.
         ' The series filter applies only to equity.
-        If Not cboMarket.Text.Equals(Constants.MarketTypes.MKT_EQUITY) Then
+        If Not cboMarket.Text.Equals(Constants.General.MKT_EQUITY) Then
             lblGroupSeries.Visible = False
             cboGroupSeries.Visible = False
         Else
             lblGroupSeries.Visible = True
             cboGroupSeries.Visible = True
-            If cboExchange.Text.Equals(Constants.ExchangeType.EX_NATIONAL) Then
-                lblGroupSeries.Text = Constants.SEGMENT_SERIES
+            If cboExchange.Text.Equals(Constants.General.EX_ZALVITRO) Then
+                lblGroupSeries.Text = a.fn.퀵퀪()
 
-                cboGroupSeries.DataSource = UserSession.IDirectFeedManager.GetDistinctGroup(CInt(Constants.General.EX_ZALVITRO_VALUE), CInt(Constants.General.MKT_EQUITY_VALUE), True, True)
-            ElseIf cboExchange.Text.Equals(Constants.ExchangeType.EX_AMEX) Then
-                lblGroupSeries.Text = Constants.SEGMENT_INDEX
-                If UserConfig.ReachedMarketClosingTime OrElse UserConfig.IsAfterHour Then
-                    cboGroupSeries.DataSource = UserSession.ReadIdx.GetDistinctSeries(False)
+                cboGroupSeries.DataSource = gobjUtilityScript.GetDistinctGroup(CInt(Constants.General.EX_ZALVITRO_VALUE), CInt(Constants.General.MKT_EQUITY_VALUE), True, True)
+            ElseIf cboExchange.Text.Equals(Constants.General.EX_NSE) Then
+                lblGroupSeries.Text = a.fn.퀈큩()
+                If mblnReachedMarketClosingTime OrElse mblnIsAfterHour Then
+                    cboGroupSeries.DataSource = gobjUtilityScript.GetDistinctSeries(False)
                 Else
                     ' The live list gets a leading blank entry so no series can be chosen.
                     Dim listSeries As ArrayList = New ArrayList()
-                    listSeries.Add(Constants.BLANK_VALUE)
+                    listSeries.Add(Constants.General.EMPTY)
 
-                    For Each series As String In UserSession.IDirectFeedManager.GetDistinctSeries(False)
+                    For Each series As String In gobjUtilityScript.GetDistinctSeries(False)
                         listSeries.Add(series.ToString)
                     Next
 
@@ -148,8 +150,8 @@ Public Class frmListTopGainers
             ' No watch is built when the list is empty or no selected row resolves to an
             ' instrument.
             If Not scripts Is Nothing AndAlso scripts.Count > 0 Then
-                objSearchEventArgs = New Search.SearchEventArgs(scripts, Nothing, Constants.BLANK_VALUE)
-                searchCriteria = New NewTemporaryMW(Constants.SCRIPT_IN_MW & cboExchange.Text, objSearchEventArgs, Constants.ToUseInCriteria, False, False, True)
+                objSearchEventArgs = New Search.SearchEventArgs(scripts, Nothing, Constants.General.EMPTY)
+                searchCriteria = New NewTemporaryMW(a.fn.큟큳() & cboExchange.Text, objSearchEventArgs, a.fn.큨퀜(), False, False, True)
             End If
         End If
     End Sub
@@ -162,13 +164,13 @@ Public Class frmListTopGainers
         Dim intCount As Integer
         Dim strSegmentHdr As String = 0
 
-        If pstrSegment Is Nothing OrElse pstrSegment.Trim = Constants.BLANK_VALUE Then
+        If pstrSegment Is Nothing OrElse pstrSegment.Trim = Constants.General.EMPTY Then
             Return strSegmentHdr
         End If
 
         Try
-            For intCount = 0 To helper.SEGMENTS.Length - 1
-                If helper.SEGMENTS(intCount).ToUpper.Contains(pstrSegment.Trim.ToUpper) Then
+            For intCount = 0 To gobjUtilityEMS.SEGMENTS.Length - 1
+                If gobjUtilityEMS.SEGMENTS(intCount).ToUpper.Contains(pstrSegment.Trim.ToUpper) Then
                     strSegmentHdr = intCount
                     Exit For
                 End If
@@ -185,9 +187,9 @@ Public Class frmListTopGainers
         Dim script As Utilities.IScript
         ' The three arrays are read in parallel, so index i of each must come from the same
         ' selected row.
-        Dim exchanges As String() = ctlInheritedList.GetAllTheSelectedValues(DirectCast(MyBase.GetValue(KeyMapConstants.EXCHANGE, Constants.BLANK_VALUE), FormColumnMap).ActualColumnName)
-        Dim markets As String() = ctlInheritedList.GetAllTheSelectedValues(Constants.BuyOrderTicketEntryKeys.MARKET_TYPE)
-        Dim tokens As String() = ctlInheritedList.GetAllTheSelectedValues(DirectCast(MyBase.GetValue(KeyMapConstants.TOKEN, Constants.BLANK_VALUE), FormColumnMap).ActualColumnName)
+        Dim exchanges As String() = ctlInheritedList.GetAllTheSelectedValues(DirectCast(MyBase.GetValue(KeyMapConstants.EXCHANGE, Constants.General.EMPTY), FormColumnMap).ActualColumnName)
+        Dim markets As String() = ctlInheritedList.GetAllTheSelectedValues(a.fn.큵큑())
+        Dim tokens As String() = ctlInheritedList.GetAllTheSelectedValues(DirectCast(MyBase.GetValue(KeyMapConstants.TOKEN, Constants.General.EMPTY), FormColumnMap).ActualColumnName)
         Dim strExchangeId As String
         Dim marketId As String
         Dim token As String
@@ -197,23 +199,23 @@ Public Class frmListTopGainers
 
         ' Only the first selected row is checked for missing values before the loop.
         If Not ((Not exchanges(0) Is Nothing AndAlso Not markets(0) Is Nothing) AndAlso Not tokens(0) Is Nothing) Then
-            MyMessage.Show(Constants.ScriptsNotSelected, UserSession.DisplayManager, Me.Text, CustomDialogIcons.INFORMATION)
+            MyMessage.Show(a.fn.퀠큆(), Constants.General.DEFAULT_BO_PARENT_SCREEN, Me.Text, CustomDialogIcons.INFORMATION)
             Exit Sub
         End If
 
         For i As Integer = 0 To exchanges.Length - 1
             If exchanges(i).Trim.Length > 0 AndAlso markets(i).Trim.Length > 0 AndAlso tokens(i).Trim.Length > 0 Then
 
-                strExchangeId = helper.GetExchangeId(exchanges(i).Trim)
-                marketId = helper.GetMarketId(markets(i))
+                strExchangeId = gobjUtilityEMS.GetExchangeId(exchanges(i).Trim)
+                marketId = gobjUtilityEMS.GetMarketId(markets(i))
                 token = tokens(i).Trim
 
                 ' Key in the form token_exchange_market, for example "1234_1_2", so a repeated
                 ' instrument is added once.
-                Dim dummy As String = token + Constants.UNDERSCORE + strExchangeId + Constants.UNDERSCORE + marketId
+                Dim dummy As String = token + "_" + strExchangeId + "_" + marketId
                 If Not scriptSelected.Contains(dummy) Then
                     scriptSelected.Add(dummy)
-                    script = UserSession.IDirectFeedManager.GetScript(CInt(strExchangeId), CLng(token), CInt(marketId))
+                    script = gobjUtilityScript.GetScript(CInt(strExchangeId), CLng(token), CInt(marketId))
                     ' Instruments the feed cannot resolve are dropped without notice.
                     If Not script Is Nothing Then
                         scripts.Add(script)
@@ -239,14 +241,14 @@ Public Class frmListTopGainers
             Dim mstrSettingStr As String, strColumn As String
             Dim objSR As System.IO.StreamReader
 
-            mstrSettingStr = Application.StartupPath & Constants.BACKSLASH & UserSession.UserId & Constants.CONFIG_GAINERLOOSER_COLUMNS_FILE
+            mstrSettingStr = Application.StartupPath & a.fn.큁() & Constants.General.UserId & a.fn.큟큪()
 
             If System.IO.File.Exists(mstrSettingStr) Then
 
                 objSR = New System.IO.StreamReader(mstrSettingStr)
                 strColumn = objSR.ReadLine()
 
-                If strColumn IsNot Nothing AndAlso strColumn.Trim() <> Constants.BLANK_VALUE Then
+                If strColumn IsNot Nothing AndAlso strColumn.Trim() <> Constants.General.EMPTY Then
                     Dim arrValues As String()
                     ' Only the first line of the file is read. Columns are separated by "|" and
                     ' fields by ",". For example, "Change %,2,80,x" moves the column headed
@@ -309,7 +311,7 @@ Public Class frmListTopGainers
                 ' The first time a user opens the screen, the default layout from the startup
                 ' folder is copied into the per-user file. The recursive call then applies it. If
                 ' the copy fails, the empty Catch leaves the layout unchanged.
-                System.IO.File.Copy(Application.StartupPath & Constants.CONFIG_GAINERLOOSER_COLUMNS_FILE, mstrSettingStr)
+                System.IO.File.Copy(Application.StartupPath & a.fn.큟큪(), mstrSettingStr)
                 SaveMaxHistoricalColumns()
             End If
 
@@ -351,7 +353,7 @@ Public Class frmListTopGainers
                     ' The check uses the value before the step, so 0.03 becomes -0.02, and only
                     ' the next Down clears the box.
                     If dblValue < 0.0 Then
-                        tbhigh.Text = Constants.BLANK_VALUE
+                        tbhigh.Text = Constants.General.EMPTY
                     End If
                 ElseIf (dblCValue > 0) AndAlso (e.KeyCode = System.Windows.Forms.Keys.Up) Then
 
@@ -363,8 +365,8 @@ Public Class frmListTopGainers
 
             Catch ex As Exception
 
-                Logger.WriteLog(Constants.MsgFromShortCutTrigger & ex.Message)
-                Logger.WriteLog(Constants.ShortKeys & dblCValue)
+                Logger.WriteLog(a.fn.큢큣() & ex.Message)
+                Logger.WriteLog(a.fn.퀌큔() & dblCValue)
             End Try
         End If
 
@@ -376,7 +378,7 @@ Public Class frmListTopGainers
             Dim dblCValue As Double = 0.05
             Try
 
-                If (tbLow.Text.Trim.Length = 0) OrElse (tbLow.Text.Trim = Constants.BLANK_STRING) Then
+                If (tbLow.Text.Trim.Length = 0) OrElse (tbLow.Text.Trim = Constants.General.EMPTY) Then
                     dblValue = 0.0
                 Else
                     dblValue = CDbl(tbLow.Text)
@@ -388,7 +390,7 @@ Public Class frmListTopGainers
                         tbLow.Text = dblValue - dblCValue
                     End If
                     If dblValue < 0.0 Then
-                        tbLow.Text = Constants.BLANK_VALUE
+                        tbLow.Text = Constants.General.EMPTY
                     End If
                 ElseIf (dblCValue > 0) AndAlso (e.KeyCode = System.Windows.Forms.Keys.Up) Then
 
@@ -399,8 +401,8 @@ Public Class frmListTopGainers
 
             Catch ex As Exception
 
-                Logger.WriteLog(Constants.MsgFromShortCutTrigger & ex.Message)
-                Logger.WriteLog(Constants.ShortKeys & dblCValue)
+                Logger.WriteLog(a.fn.큢큣() & ex.Message)
+                Logger.WriteLog(a.fn.퀌큔() & dblCValue)
             End Try
         End If
     End Sub
@@ -413,58 +415,58 @@ Public Class frmListTopGainers
 
 
         If chkhistory.Checked Then
-            paramList(0) = Constants.PriceType.PRICE
-            valueList(0) = Constants.DataType.GAIN
+            paramList(0) = a.fn.큵큲()
+            valueList(0) = "GAIN"
 
-            paramList(1) = Constants.ParamNames.PERIOD
+            paramList(1) = a.fn.퀁큝()
             If radioWeekly.Checked Then
-                valueList(1) = Constants.TimeFrame.WEEKLY
+                valueList(1) = a.fn.퀁큭()
             ElseIf RadioMonthly.Checked Then
-                valueList(1) = Constants.TimeFrame.MONTHLY
+                valueList(1) = a.fn.큢큕()
             ElseIf RadioQuaterly.Checked Then
-                valueList(1) = Constants.TimeFrame.QUATERLY
+                valueList(1) = a.fn.큢퀫()
             ElseIf RadioYearly.Checked Then
-                valueList(1) = Constants.TimeFrame.YEARLY
+                valueList(1) = a.fn.큢퀘()
             End If
 
-            paramList(2) = Constants.ParamNames.EXCHANGEID
-            valueList(2) = helper.GetExchangeId(cboExchange)
+            paramList(2) = "exchangeId"
+            valueList(2) = gobjUtilityEMS.GetExchangeId(cboExchange)
 
-            paramList(3) = Constants.ParamNames.MARKETID
-            valueList(3) = helper.GetMarketId(cboMarket)
+            paramList(3) = "market"
+            valueList(3) = gobjUtilityEMS.GetMarketId(cboMarket)
 
-            paramList(4) = Constants.ParamNames.SEGMENTID
-            valueList(4) = helper.GetSegmentId(cboSegment)
+            paramList(4) = "segmentId"
+            valueList(4) = gobjUtilityEMS.GetSegmentId(cboSegment)
 
-            paramList(5) = Constants.ParamNames.TOP
+            paramList(5) = a.fn.큖퀯()
             valueList(5) = CboTop.Text
 
-            paramList(6) = Constants.ParamNames.HIGH
+            paramList(6) = a.fn.큢퀈()
             valueList(6) = tbhigh.Text
-            paramList(7) = Constants.ParamNames.LOW
+            paramList(7) = a.fn.큢퀀()
             valueList(7) = tbLow.Text
         Else
 
             paramList(Parameters.ExchangeId) = Constants.TopGainerBean.f_ExId
-            valueList(Parameters.ExchangeId) = helper.GetExchangeId(cboExchange)
+            valueList(Parameters.ExchangeId) = gobjUtilityEMS.GetExchangeId(cboExchange)
 
             paramList(Parameters.SegmentId) = Constants.TopGainerBean.f_SegmentId
-            valueList(Parameters.SegmentId) = helper.GetSegmentId(cboSegment)
+            valueList(Parameters.SegmentId) = gobjUtilityEMS.GetSegmentId(cboSegment)
 
             paramList(Parameters.Market) = Constants.TopGainerBean.f_Market
-            valueList(Parameters.Market) = helper.GetMarketId(cboMarket)
+            valueList(Parameters.Market) = gobjUtilityEMS.GetMarketId(cboMarket)
 
-            paramList(Parameters.GROUP) = Constants.TopCriteria.CRITERIA
+            paramList(Parameters.GROUP) = a.fn.퀵퀪()
             valueList(Parameters.GROUP) = cboGroupSeries.Text
 
-            paramList(Parameters.Top) = Constants.TopGainerBean.f_Top
+            paramList(Parameters.Top) = a.fn.큖퀯()
             valueList(Parameters.Top) = CboTop.Text
 
 
-            paramList(Parameters.High) = Constants.TopGainerBean.f_High
+            paramList(Parameters.High) = a.fn.퀁퀅()
             valueList(Parameters.High) = tbhigh.Text
 
-            paramList(Parameters.Low) = Constants.TopGainerBean.f_Low
+            paramList(Parameters.Low) = a.fn.퀁큁()
             valueList(Parameters.Low) = tbLow.Text
 
         End If
@@ -475,14 +477,14 @@ Public Class frmListTopGainers
             ' The same checkbox that built the parameters picks the servlet, so the two must stay
             ' in step.
             If chkhistory.Checked Then
-                GetdataFromServer(Constants.ServletName.GAINER_LOSER_LIST_HISTORICAL_SERVLET, paramList, valueList, False, CType(callBack, System.Delegate), False, Constants.BLANK_VALUE)
+                GetDataFromServer(a.fn.큢큓(), paramList, valueList, False, CType(callBack, System.Delegate), False, Constants.General.EMPTY)
             Else
 
-                GetdataFromServer(Constants.TopGainerBean.SERVLET_NAME_LIST_TOP_GAINERS, paramList, valueList, False, CType(callBack, System.Delegate), False, Constants.BLANK_VALUE)
+                GetDataFromServer(Constants.TopGainerBean.SERVLET_NAME_LIST_TOP_GAINERS, paramList, valueList, False, CType(callBack, System.Delegate), False, Constants.General.EMPTY)
             End If
 
         Catch ex As Exception
-            MyMessage.Show(ex.Message, UserSession.DisplayManager, Me.Text, CustomDialogIcons.CANCEL)
+            MyMessage.Show(ex.Message, Constants.General.DEFAULT_BO_PARENT_SCREEN, Me.Text, CustomDialogIcons.CANCEL)
         End Try
     End Sub
     Private Sub chkhistory_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkhistory.CheckedChanged
@@ -520,7 +522,7 @@ Public Class frmListTopGainers
             If _arrFields Is Nothing Then _arrFields = ctlInheritedList.GetColumnHeaders()
         Else
             Dim errormessage As String = objRecordHelper.getField(0, 1)
-            MyMessage.Show(errormessage, UserSession.DisplayManager, Me.Text, CustomDialogIcons.INFORMATION)
+            MyMessage.Show(errormessage, Constants.General.DEFAULT_BO_PARENT_SCREEN, Me.Text, CustomDialogIcons.INFORMATION)
         End If
 
     End Sub

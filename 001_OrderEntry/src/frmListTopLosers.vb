@@ -43,6 +43,8 @@ Public Class frmListTopLosers
     End Enum
 
     Private alColumnsNotToAdd As ArrayList = New ArrayList
+    ''' <summary>Nothing sets these: the column layout is always re-applied and the series list starts blank.</summary>
+    Private Shared mblnAnyExchangeSelected, mblnAnySeriesSelected As Boolean
     Private varStrColumns() As String
     Public Declare Auto Function SendMessage Lib "user32.dll" ( _
            ByVal hWnd As IntPtr, ByVal Message As Integer, _
@@ -74,12 +76,12 @@ Public Class frmListTopLosers
     End Sub
 
     Private Sub FillComboOfForm()
-        Utilities.UtilitiesHelper.UtilityEMS.FillExchangeCombo(Me.cboExchange, True)
-        Utilities.UtilitiesHelper.UtilityEMS.FillMarketCombo(Me.cboMarket, True)
-        Utilities.UtilitiesHelper.UtilityEMS.FillSegmentCombo(Me.cboSegment, True, False)
+        gobjUtilityEMS.FillExchangeCombo(Me.cboExchange, True)
+        gobjUtilityEMS.FillMarketCombo(Me.cboMarket, True)
+        gobjUtilityEMS.FillSegmentCombo(Me.cboSegment, True, False)
         ' Setting the exchange after the combos are filled lets cboExchange_SelectedIndexChanged
         ' refill market and segment when the selection changes.
-        Utilities.UtilitiesHelper.UtilityEMS.SetExchangeId(Me.cboExchange, Utilities.UtilitiesHelper.UtilityEMS.GetExchangeId(Constants.General.EX_ZALVITRO_VALUE))
+        gobjUtilityEMS.SetExchangeId(Me.cboExchange, gobjUtilityEMS.GetExchangeId(Constants.General.EX_ZALVITRO_VALUE))
     End Sub
 
     Private Sub FrmListTop20s_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -92,7 +94,7 @@ Public Class frmListTopLosers
         Me.cboGroupSeries.Visible = False
         Me.CboTop.SelectedIndex = CboTop.FindString(a.fn.큖퀷())
 
-        InitialiseDockManager(Me, Me.pnlSearch, a.fn.퀰큣(), 3, Me.ctlInheritedList, DockManger)
+        큕.퀭.큕(Me, Me.pnlSearch, a.fn.퀰큣(), 3, Me.ctlInheritedList, DockManger)
 
         Me.cboGroupSeries.SelectedValue = 0
         Me.tbhigh.Text = a.fn.퀈()
@@ -112,14 +114,14 @@ Public Class frmListTopLosers
     Private Sub FrmListTopLosers_ColumnResizePositionComplete() Handles ctlInheritedList.ColumnResizePositionComplete
         ' Hidden columns are forced back to width 0 after a resize or move, but only when neither
         ' selection flag is set.
-        If Not Constants.General.TOP_20_LOSER_IS_ANY_EXCHANGE_SELECTED AndAlso Not Constants.General.TOP_20_LOSER_IS_ANY_SERIES_SELECTED Then
+        If Not mblnAnyExchangeSelected AndAlso Not mblnAnySeriesSelected Then
             Call HideColumns()
         End If
     End Sub
 
 
     Private Sub cboExchange_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboExchange.SelectedIndexChanged
-        Utilities.UtilitiesHelper.UtilityEMS.OnExchangesChanged(Me.cboExchange, Me.cboMarket, Me.cboSegment, False, Nothing, False)
+        gobjUtilityEMS.OnExchangesChanged(Me.cboExchange, Me.cboMarket, Me.cboSegment, False, Nothing, False)
     End Sub
 
     ''' <summary>
@@ -128,7 +130,7 @@ Public Class frmListTopLosers
     ''' </summary>
     Private Sub btnExchange_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboMarket.SelectedIndexChanged
 
-        Utilities.UtilitiesHelper.UtilityEMS.OnMarketChanged(Me.cboExchange, Me.cboMarket, Me.cboSegment, False, Nothing, False)
+        gobjUtilityEMS.OnMarketChanged(Me.cboExchange, Me.cboMarket, Me.cboSegment, False, Nothing, False)
         Me.cboGroupSeries.DataSource = Nothing
 
         If Not Me.cboMarket.Text.Equals(a.fn.클큋()) Then
@@ -141,16 +143,16 @@ Public Class frmListTopLosers
         ' The exchange decides whether the combo lists groups from the script store or series.
         If Me.cboExchange.Text.Equals(a.fn.퀈퀑()) Then
             Me.lblGroupSeries.Text = a.fn.퀵퀪()
-            Me.cboGroupSeries.DataSource = Constants.General.SCRIPT_BO.GetDistinctGroup(Constants.General.EX_ZALVITRO_VALUE, Constants.General.MKT_EQUITY_VALUE, True, True)
+            Me.cboGroupSeries.DataSource = gobjUtilityScript.GetDistinctGroup(Constants.General.EX_ZALVITRO_VALUE, Constants.General.MKT_EQUITY_VALUE, True, True)
         ElseIf Me.cboExchange.Text.Equals(a.fn.퀏큠()) Then
             Me.lblGroupSeries.Text = a.fn.퀈큩()
-            If Constants.General.TOP_20_LOSER_IS_ANY_EXCHANGE_SELECTED OrElse Constants.General.TOP_20_LOSER_IS_ANY_SERIES_SELECTED Then
-                Me.cboGroupSeries.DataSource = Utilities.UtilitiesHelper.UtilityEMS.GetDistinctSeries(False)
+            If mblnAnyExchangeSelected OrElse mblnAnySeriesSelected Then
+                Me.cboGroupSeries.DataSource = gobjUtilityScript.GetDistinctSeries(False)
             Else
                 ' Without either flag, the a.fn.퀈() entry is placed ahead of the series.
                 Dim list As ArrayList = New ArrayList
                 list.Add(a.fn.퀈())
-                For Each SeriesStr As String In Constants.General.SCRIPT_BO.GetDistinctSeries(False)
+                For Each SeriesStr As String In gobjUtilityScript.GetDistinctSeries(False)
                     list.Add(SeriesStr.ToString())
                 Next
                 Me.cboGroupSeries.DataSource = list.ToArray()
@@ -199,17 +201,17 @@ Public Class frmListTopLosers
         If strExchangeId(0) IsNot Nothing AndAlso strMarket(0) IsNot Nothing AndAlso strSegmentId(0) IsNot Nothing Then
             For intCount As Integer = 0 To strExchangeId.Length - 1
                 If strExchangeId(intCount).Trim.Length > 0 AndAlso strMarket(intCount).Trim.Length > 0 AndAlso strSegmentId(intCount).Trim.Length > 0 Then
-                    lstrExchangeId = Utilities.UtilitiesHelper.UtilityEMS.GetExchangeId(strExchangeId(intCount).Trim())
+                    lstrExchangeId = gobjUtilityEMS.GetExchangeId(strExchangeId(intCount).Trim())
                     ' lstrSegment is filled from GetMarketId, so the key and the GetScript call
                     ' use the market id in that position.
-                    lstrSegment = Utilities.UtilitiesHelper.UtilityEMS.GetMarketId(strMarket(intCount))
+                    lstrSegment = gobjUtilityEMS.GetMarketId(strMarket(intCount))
                     lstrToken = strSegmentId(intCount).Trim()
                     ScriptStrCode = lstrToken & a.fn.퀈퀾() & lstrExchangeId & a.fn.퀈퀾() & lstrSegment
                     ' The token, exchange and market key keeps a script that appears in several
                     ' selected rows from being added twice.
                     If Not arrStrMultiLegKey.Contains(ScriptStrCode) Then
                         arrStrMultiLegKey.Add(ScriptStrCode)
-                        Dim allScript As Utilities.IScript = Constants.General.SCRIPT_BO.GetScript(CInt(lstrExchangeId), CLng(lstrToken), CInt(lstrSegment))
+                        Dim allScript As Utilities.IScript = gobjUtilityScript.GetScript(CInt(lstrExchangeId), CLng(lstrToken), CInt(lstrSegment))
 
                         ' Only scripts found by GetScript are added, so the collection can be
                         ' empty even when rows were selected.
@@ -417,11 +419,11 @@ Public Class frmListTopLosers
                 strTopLoserValues(1) = a.fn.큢퀘()
             End If
             strTopLoserParameters(2) = "exchangeId"
-            strTopLoserValues(2) = Utilities.UtilitiesHelper.UtilityEMS.GetExchangeId(cboExchange)
+            strTopLoserValues(2) = gobjUtilityEMS.GetExchangeId(cboExchange)
             strTopLoserParameters(3) = "market"
-            strTopLoserValues(3) = Utilities.UtilitiesHelper.UtilityEMS.GetMarketId(cboMarket)
+            strTopLoserValues(3) = gobjUtilityEMS.GetMarketId(cboMarket)
             strTopLoserParameters(4) = "segmentId"
-            strTopLoserValues(4) = Utilities.UtilitiesHelper.UtilityEMS.GetSegmentId(cboSegment)
+            strTopLoserValues(4) = gobjUtilityEMS.GetSegmentId(cboSegment)
             strTopLoserParameters(5) = a.fn.큖퀯()
             strTopLoserValues(5) = Me.CboTop.Text
             strTopLoserParameters(6) = a.fn.큢퀈()
@@ -430,11 +432,11 @@ Public Class frmListTopLosers
             strTopLoserValues(7) = Me.tbLow.Text
         Else
             strTopLoserParameters(0) = Constants.TopLoserBean.f_ExId
-            strTopLoserValues(0) = Utilities.UtilitiesHelper.UtilityEMS.GetExchangeId(cboExchange)
+            strTopLoserValues(0) = gobjUtilityEMS.GetExchangeId(cboExchange)
             strTopLoserParameters(1) = Constants.TopLoserBean.f_SegmentId
-            strTopLoserValues(1) = Utilities.UtilitiesHelper.UtilityEMS.GetSegmentId(cboSegment)
+            strTopLoserValues(1) = gobjUtilityEMS.GetSegmentId(cboSegment)
             strTopLoserParameters(2) = Constants.TopLoserBean.f_Market
-            strTopLoserValues(2) = Utilities.UtilitiesHelper.UtilityEMS.GetMarketId(cboMarket)
+            strTopLoserValues(2) = gobjUtilityEMS.GetMarketId(cboMarket)
             strTopLoserParameters(3) = a.fn.퀵퀪()
             strTopLoserValues(3) = Me.cboGroupSeries.Text
             strTopLoserParameters(4) = a.fn.큖퀯()
@@ -451,9 +453,9 @@ Public Class frmListTopLosers
         myResponseReceiver = New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf Me.OnTopLosersReceived)
         Try
             If Me.chkhistory.Checked Then
-                Utilities.UtilitiesHelper.UtilityEMS.GetNonParseReq(a.fn.큢큓(), strTopLoserParameters, strTopLoserValues, False, myResponseReceiver, False, a.fn.퀈())
+                GetDataFromServer(a.fn.큢큓(), strTopLoserParameters, strTopLoserValues, False, myResponseReceiver, False, a.fn.퀈())
             Else
-                Utilities.UtilitiesHelper.UtilityEMS.GetNonParseReq(Constants.TopLoserBean.SERVLET_NAME_LIST_TOP_LOSERS, strTopLoserParameters, strTopLoserValues, False, myResponseReceiver, False, a.fn.퀈())
+                GetDataFromServer(Constants.TopLoserBean.SERVLET_NAME_LIST_TOP_LOSERS, strTopLoserParameters, strTopLoserValues, False, myResponseReceiver, False, a.fn.퀈())
             End If
         Catch ex As System.Exception
             CommonDialog.MyMessage.Show(ex.Message, Constants.General.DEFAULT_BO_PARENT_SCREEN, Me.Text, CommonDialog.CustomDialogIcons.Warning)

@@ -692,4 +692,39 @@ Partial Class frmOFSBulkOrderModificationBook
     End Sub
 
 
+    Friend WithEvents OF_IP_AMO_StatusLabel As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents SearchControlProduct As SearchControl.SearchControl
+    Friend WithEvents SplitterMain As System.Windows.Forms.Splitter
+    Friend WithEvents TableLayoutPanel5 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents TableLayoutPanel_SearchLeft As GUI.cmpPanel
+    Friend WithEvents VirtualListFast1 As InheritedList.InheritedVirtualListfast
+    Friend WithEvents buttonCancel As GUI.cmpButton
+    Friend WithEvents buttonCancelModification As GUI.cmpButton
+    Friend WithEvents buttonRight_BuyIntraDay As GUI.cmpLabel
+    Friend WithEvents buttonSave As GUI.cmpButton
+    Friend WithEvents cbIntraday As GUI.cmpCheckbox
+    Friend WithEvents cmpButton_AVGADJ As GUI.cmpButton
+    Friend WithEvents cmpButton_Disc As GUI.cmpButton
+    Friend WithEvents cmpButton_GTC As GUI.cmpButton
+    Friend WithEvents cmpButton_GTD As GUI.cmpButton
+    Friend WithEvents cmpLabel5 As GUI.cmpLabel
+    Friend WithEvents cmpPanelBottom As GUI.cmpPanel
+    Friend WithEvents cmpPanelLeft_Right As GUI.cmpPanel
+    Friend WithEvents comboBox_QTY_Condition As GUI.cmpCombobox
+    Friend WithEvents largeMsgStatusLabel As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lblBuySell As System.Windows.Forms.Label
+    Friend WithEvents lblLabelCaption As System.Windows.Forms.Label
+    Friend WithEvents lblOF_IP_AMO As System.Windows.Forms.Label
+    Friend WithEvents m_Filler As InheritedList.InheritedVirtualListfast
+    Friend WithEvents m_Label_ColumnSearchAndSort As System.Windows.Forms.Label
+    Friend WithEvents m_panelEmpty As GUI.cmpPanel
+    Friend WithEvents m_txtPrice As GUI.cmpTextbox
+    Friend WithEvents panelLeftBulkOrderMain1 As GUI.cmpPanel
+    Friend WithEvents panelRight As GUI.cmpPanel
+    Friend WithEvents posCashStatusLabel As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents smallMsgStatusLabel As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents textBox_QTY_Value As GUI.cmpTextbox
+    Friend WithEvents userStatusLabel As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents vCombo_AddOrderForInstrumentType1 As GUI.cmpCombobox
+    Friend WithEvents vSearchBuyIndividual As GUI.cmpLabel
 End Class

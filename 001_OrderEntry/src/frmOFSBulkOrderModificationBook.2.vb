@@ -17,7 +17,6 @@ Partial Public Class frmOFSBulkOrderModificationBook
 
     Private extFilterTable As ScreenSQL
 
-    Private Declare Function SetFocus Lib "user32" (ByVal hwnd As IntPtr) As IntPtr
 
 
     <DllImport("user32.dll", EntryPoint:="SendMessageW")>

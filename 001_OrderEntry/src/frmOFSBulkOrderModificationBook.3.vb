@@ -31,11 +31,6 @@ Partial Public Class frmOFSBulkOrderModificationBook
     Private mintValidityColumn As Short
     Private mstrOrderBookTradeMsg As String
 
-    Private Declare Ansi Function SetFocus Lib "user32" (ByVal hWnd As IntPtr) As IntPtr
-
-    <DllImport("user32.dll", EntryPoint:="SendMessageW")>
-    Private Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal msg As UInteger, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
-    End Function
 
     ''' <summary>
     ''' Shared, so one set of totals serves every open instance of this form. They are seeded when

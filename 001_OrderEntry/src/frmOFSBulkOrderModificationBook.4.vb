@@ -35,11 +35,6 @@ Partial Public Class frmOFSBulkOrderModificationBook
     Private mstrAlgoReqPart8 As String
     Private mstrAlgoReqPart9 As String
 
-    Private Declare Function SetFocus Lib "user32" Alias "SetFocus" (ByVal hwnd As IntPtr) As IntPtr
-
-    <DllImport("user32.dll", EntryPoint:="SendMessageW")>
-    Private Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal Msg As UInteger, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
-    End Function
 
     ''' <summary>
     ''' These totals are Shared, so every open instance of this form reads and writes the same

@@ -17,17 +17,6 @@ Partial Public Class frmOFSBulkOrderModificationBook
     Dim booIsMaximumised As Boolean
 #Region "declarations"
 
-    <DllImport("user32", CharSet:=CharSet.Ansi, SetLastError:=True, _
-   ExactSpelling:=True)> _
-    Private Shared Function SetFocus(ByVal hWnd As IntPtr) As IntPtr
-
-    End Function
-
-    <DllImport("user32.dll", EntryPoint:="SendMessageW")> _
-    Private Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal msg As UInt32, _
-     ByVal wParam As Int32, ByVal lParam As Int32) As Int32
-
-    End Function
 
 #End Region
 

@@ -512,8 +512,8 @@ Partial Public Class frmOFSBulkOrderModificationBook
     ''' Builds the request details of the order list screen from the order values
     ''' </summary>
     ''' <returns></returns>
-    Private Function GetOrderScreenInfo() As MyGlobalDeclarations.ScreenInfo
-        Dim objScreenInfo As New MyGlobalDeclarations.ScreenInfo()
+    Private Function GetOrderScreenInfo() As ScreenInfo
+        Dim objScreenInfo As New ScreenInfo()
         ' The screen id matches the one the local order reader is created with, so the presence
         ' check and the later read use the same store.
         objScreenInfo.SetScreenId(ScreenConstants.SCREEN_LIST_ORDER)

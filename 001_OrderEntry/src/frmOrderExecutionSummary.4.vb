@@ -6,7 +6,7 @@ Partial Public Class frmOrderExecutionSummary
     Inherits GUI.cmpForm
 
 #Region "Events"
-    Public Event EditOrderEvent As EditOrderEventEventHandler
+    Public Event EditOrderEvent As frmListOrders.EditOrderEventEventHandler
 #End Region
 #Region "Global Variables"
     Private miOEIdOrderId As Int16
@@ -22,9 +22,6 @@ Partial Public Class frmOrderExecutionSummary
     Private mstrCDataInfo As String
     Private mstrKeyValue As String
 
-    <DllImport("user32.dll", EntryPoint:="SendMessageW")>
-    Private Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal wMsg As UInteger, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
-    End Function
 
     ''' <summary>
     ''' The status bar shows the current row count, and an empty list shows 0.

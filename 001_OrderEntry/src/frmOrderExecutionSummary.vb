@@ -314,12 +314,6 @@ Partial Public Class frmOrderExecutionSummary
 
     End Sub
 
-    Public Sub FindOrderSummary(Optional ByVal pblnGetValuesFromControl As Boolean = True, Optional ByVal pblnSetPrefix As Boolean = True, Optional ByVal pstrOrdNum As String = "", Optional ByVal pstrUsId As String = "" _
-           , Optional ByVal pstrExch As String = "", Optional ByVal pstrToken As String = "", Optional ByVal pstrTrdNum As String = "", Optional ByVal pstrOrdTrnsCd As String = "", Optional ByVal pobjRecordHelper As RecordHelper = Nothing)
-        ''Added Id filter as a paramter to defferntiate the cross ID filter with manual FindTrade received
-        FindTrades(pblnGetValuesFromControl, pblnSetPrefix, pstrOrdNum, pstrUsId, pstrExch, pstrToken, pstrTrdNum, pstrOrdTrnsCd, pobjRecordHelper)
-    End Sub
-
     Public Sub SetPrefix(Optional ByVal pblnSetPrefix As Boolean = True)
         If pblnSetPrefix Then
             ' A blank or whitespace prefix leaves the chosen account alone. A non-empty prefix
@@ -455,5 +449,14 @@ Partial Public Class frmOrderExecutionSummary
         OpenExecutedOrderBook()
 
     End Sub
+
+    ''' <summary>
+    ''' The selected row's value in the column that the key map names, as the other books answer it.
+    ''' </summary>
+    Public Function GetValue(ByVal pstrName As String) As Object Implements IBaseForm.GetValue
+        Dim lobjColumn As KeyMaps.FormColumnMap = TryCast(MyBase.GetValue(pstrName, String.Empty), KeyMaps.FormColumnMap)
+        If lobjColumn Is Nothing Then Return Nothing
+        Return lstListView.GetSelectedValue(lobjColumn.ActualColumnName)
+    End Function
 
 End Class

@@ -144,7 +144,7 @@ Public Class FetchDataFromZALRORO
                     _objScreen.ProcessHeaderData(_strWhereClause, _objRecordHelper)
                     plstrData = _objScreen.FullData
                 Else
-                    plstrData = EMPTY_STRING
+                    plstrData = String.Empty
                 End If
             End SyncLock
 

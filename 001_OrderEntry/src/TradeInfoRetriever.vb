@@ -69,7 +69,7 @@ Public Class TradeInfoRetriever
         ' Messages starting with 3, 5, 4 or ORDER_EXEC followed by the column separator carry a
         ' header up to the first record separator, and that header is cut off. Without a record
         ' separator, the message is treated as empty.
-        If (pstrTradeMessage.StartsWith(CStr(3) & Constants.StockConstants.COLUMNSEPARATOR) Or pstrTradeMessage.StartsWith(CStr(5) & Constants.StockConstants.COLUMNSEPARATOR) Or pstrTradeMessage.StartsWith(CStr(4) & Constants.StockConstants.COLUMNSEPARATOR) Or pstrTradeMessage.StartsWith(BroadcastHelper.ORDER_EXEC & Constants.StockConstants.COLUMNSEPARATOR)) Then
+        If (pstrTradeMessage.StartsWith(CStr(3) & Constants.StockConstants.COLUMNSEPARATOR) Or pstrTradeMessage.StartsWith(CStr(5) & Constants.StockConstants.COLUMNSEPARATOR) Or pstrTradeMessage.StartsWith(CStr(4) & Constants.StockConstants.COLUMNSEPARATOR) Or pstrTradeMessage.StartsWith(ORDER_EXEC & Constants.StockConstants.COLUMNSEPARATOR)) Then
             intPos = pstrTradeMessage.IndexOf(Constants.StockConstants.RECORDSEPARATOR)
             If intPos < 0 Then
                 pstrTradeMessage = ""
@@ -162,7 +162,7 @@ Public Class TradeInfoRetriever
                                 ' symbol, 3 exchange, 19 client code and 41 side.
                                 objTickerData.Quantity = rh.getField(i, 9)
                                 objTickerData.Symbol = rh.getField(i, 36)
-                                objTickerData.Exchange = General.g_objExchangeConfig.GetExchangeString(rh.getField(i, 3))
+                                objTickerData.Exchange = gobjUtilityEMS.GetExchangeString(rh.getField(i, 3))
                                 objTickerData.ClientCode = rh.getField(i, 19)
                                 'Order Side
                                 objTickerData.BuySell = rh.getField(i, 41)
@@ -263,7 +263,7 @@ Public Class TradeInfoRetriever
                 marrOrderFields = New String(MAX_ORDER_FIELD) {}
 
                 For iIndex As Integer = INT_ONE To MAX_ORDER_FIELD Step INT_ONE
-                    marrOrderFields(iIndex) = LocalDbUtility.GetStringValue(objReader.GetString(iIndex - INT_ONE))
+                    marrOrderFields(iIndex) = Convert.ToString(objReader.GetString(iIndex - INT_ONE))
                 Next
 
                 ''After reading the record we are closing the reader so that the command can be called again
@@ -323,6 +323,9 @@ Public Class TradeInfoRetriever
 #End Region
 
 #End Region
+
+    ''' <summary>The code of an order execution message, beside the codes 3, 4 and 5.</summary>
+    Private Const ORDER_EXEC As String = "ORDER_EXEC"
 
 
 End Class

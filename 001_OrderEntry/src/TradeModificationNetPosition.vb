@@ -55,12 +55,12 @@ Public Class frmTradeModificationNetPosition
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOK.Click
         If String.IsNullOrWhiteSpace(cboIntradayDelivery.Text) Then
             Dim strInformation As String = "Intraday/Delivery must be selected before modifying."
-            CommonDialog.MyMessage.Show(strInformation, FormNames.MODIFY_NET_POSITION, Me.Text, CommonDialog.CustomDialogIcons.diError)
+            CommonDialog.MyMessage.Show(strInformation, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.diError)
             Exit Sub
         Else
             If String.IsNullOrWhiteSpace(cboBuySell.Text) Then
                 Dim strInformation As String = "Buy/Sell must be selected before modifying."
-                CommonDialog.MyMessage.Show(strInformation, FormNames.MODIFY_NET_POSITION, Me.Text, CommonDialog.CustomDialogIcons.diError)
+                CommonDialog.MyMessage.Show(strInformation, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.diError)
                 Exit Sub
             Else
                 Me.Close()

@@ -51,7 +51,7 @@ Public Class TradeTickerController
 
         Try
             ' GetCurrentTradeInfo takes the count ByVal, so lngCount stays 0 here.
-            objTickerData = objTradeInfoRetriever.GetCurrentTradeInfo(General.m_objUserInformationCollection.UserId, pstrTradeMessage, lngCount, Nothing)
+            objTickerData = objTradeInfoRetriever.GetCurrentTradeInfo(gobjUtilityLoginDetails.UserId, pstrTradeMessage, lngCount, Nothing)
 
             If Not objTickerData Is Nothing Then
                 ' The text is exchange, asterisk, symbol, hyphen separator, quantity, slash,

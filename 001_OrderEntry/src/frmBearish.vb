@@ -41,10 +41,10 @@ Public Class frmBearish
     ''' exchange change resets cboMarket to index 0.
     ''' </summary>
     Private Sub intializeControls()
-        MyMatrix.FillExchangeCombo((cboExchange), False)
-        MyMatrix.FillMarketCombo((cboMarket), False)
-        MyMatrix.FillSegmentCombo((cboSegment), False, False)
-        MyMatrix.SetExchangeId((cboExchange), MyMatrix.GetExchangeId(gCurrentExch))
+        gobjUtilityEMS.FillExchangeCombo((cboExchange), False)
+        gobjUtilityEMS.FillMarketCombo((cboMarket), False)
+        gobjUtilityEMS.FillSegmentCombo((cboSegment), False, False)
+        gobjUtilityEMS.SetExchangeId((cboExchange), gobjUtilityEMS.GetExchangeId(Constants.General.EX_ZALVITRO_VALUE))
     End Sub
 
     Public Sub FillListView()
@@ -54,11 +54,11 @@ Public Class frmBearish
         Dim SecValue() As String = New String(9) {}
 
         FirstValue(0) = "Exchange"
-        SecValue(0) = MyMatrix.GetExchangeId((cboExchange))
+        SecValue(0) = gobjUtilityEMS.GetExchangeId((cboExchange))
         FirstValue(1) = "Segment"
-        SecValue(1) = MyMatrix.GetSegmentId((cboSegment))
+        SecValue(1) = gobjUtilityEMS.GetSegmentId((cboSegment))
         FirstValue(2) = "Instrument"
-        SecValue(2) = MyMatrix.GetMarketId((cboMarket))
+        SecValue(2) = gobjUtilityEMS.GetMarketId((cboMarket))
         FirstValue(3) = "Group"
         ' The group/series text is sent even while that combo is hidden.
         SecValue(3) = cboGroupSeries.Text
@@ -70,9 +70,9 @@ Public Class frmBearish
         ' The grid is filled only through this callback, never from SendReq's return.
         Dim del As New HTTPHelper.ResponseReturned(AddressOf OnResponseReceived)
         Try
-            SendReq(REQ_BEARISHSCRIPT, FirstValue, SecValue, False, del, False, "")
+            GetDataFromServer(ScannerRequests.BEARISH, FirstValue, SecValue, False, del, False, "")
         Catch ex As Exception
-            MyMessage.Show(ex.Message, MyMatrixAPIName, Text, CustomDialogIcons.Error)
+            MyMessage.Show(ex.Message, gstrMyTitle, Text, CustomDialogIcons.Error)
         End Try
     End Sub
 
@@ -83,7 +83,7 @@ Public Class frmBearish
         cboGroupSeries.Visible = False
         ' FindString returns -1 when the text is missing, which leaves nothing selected.
         CboTop.SelectedIndex = CboTop.FindString("6 Digit")
-        SetContainerProperties(Me, pnlSearch, "Top Bullish Script", 3, ctlInheritedList, dockmanger)
+        큕.퀭.큕(Me, pnlSearch, "Top Bullish Script", 3, ctlInheritedList, dockmanger)
         If cboGroupSeries.Items.Count > 0 Then
             cboGroupSeries.SelectedIndex = 0
         End If
@@ -98,31 +98,31 @@ Public Class frmBearish
     End Sub
 
     Private Sub SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboExchange.SelectedIndexChanged
-        MyMatrix.OnExchangesChanged((cboExchange), (cboMarket), (cboSegment), False, Nothing, False)
+        gobjUtilityEMS.OnExchangesChanged((cboExchange), (cboMarket), (cboSegment), False, Nothing, False)
         ' Selecting the first instrument runs MarketIndexChanged when the index actually changes,
         ' which rebuilds the group/series list.
         cboMarket.SelectedIndex = 0
     End Sub
 
     Private Sub MarketIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboMarket.SelectedIndexChanged
-        MyMatrix.OnMarketChanged((cboExchange), (cboMarket), (cboSegment), False, Nothing, False)
+        gobjUtilityEMS.OnMarketChanged((cboExchange), (cboMarket), (cboSegment), False, Nothing, False)
         ' Cleared first so a list from the previous instrument or exchange never stays bound.
         cboGroupSeries.DataSource = Nothing
-        If Not cboMarket.Text.Equals(cnsSERIES) Then
+        If Not cboMarket.Text.Equals(Constants.General.MKT_EQUITY) Then
             lblGroupSeries.Visible = False
             cboGroupSeries.Visible = False
         Else
             lblGroupSeries.Visible = True
             cboGroupSeries.Visible = True
-            If cboExchange.Text.Equals(strZALVITRO) Then
+            If cboExchange.Text.Equals(Constants.General.EX_ZALVITRO) Then
                 lblGroupSeries.Text = "Group"
-                cboGroupSeries.DataSource = ReplicationMDB.GetDistinctGroup(CInt(Constants.General.EX_ZALVITRO_VALUE), CInt(Constants.General.MKT_EQUITY_VALUE), True, True)
-            ElseIf cboExchange.Text.Equals(strNSE) Then
+                cboGroupSeries.DataSource = gobjUtilityScript.GetDistinctGroup(CInt(Constants.General.EX_ZALVITRO_VALUE), CInt(Constants.General.MKT_EQUITY_VALUE), True, True)
+            ElseIf cboExchange.Text.Equals(Constants.General.EX_NSE) Then
                 lblGroupSeries.Text = "Series"
-                If Not IS_NCDEX AndAlso Not IS_MCDEX Then
-                    cboGroupSeries.DataSource = ReplicationMDB.GetDistinctSeries(False)
+                If Not mblnAnyExchangeSelected AndAlso Not mblnAnySeriesSelected Then
+                    cboGroupSeries.DataSource = gobjUtilityScript.GetDistinctSeries(False)
                 Else
-                    cboGroupSeries.DataSource = mstrDBObject.GetDistinctSeries(False)
+                    cboGroupSeries.DataSource = gobjUtilityScript.GetDistinctSeries(False)
                 End If
             End If
         End If
@@ -138,7 +138,7 @@ Public Class frmBearish
             ' A market watch opens only when at least one script resolved.
             If Not mScriptCollection Is Nothing AndAlso mScriptCollection.Count > 0 Then
                 Me.receviedSearchArgs = New SearchEventArgs(mScriptCollection, Nothing, "")
-                Me.mMarketWatch = New TemporaryMW("Top Bullish Script", receviedSearchArgs, SearchTypeId, False, False, True)
+                Me.mMarketWatch = New TemporaryMW("Top Bullish Script", receviedSearchArgs, a.fn.큨퀜(), False, False, True)
             End If
         End If
     End Sub
@@ -166,15 +166,15 @@ Public Class frmBearish
             For index = 0 To strExchId.Length - 1
                 If strExchId(index).Trim.Length > 0 AndAlso arrSegmentId(index).Trim.Length > 0 _
                     AndAlso strMarketId(index).Trim.Length > 0 Then
-                    strExchangeId = MyMatrix.GetExchangeId(strExchId(index).Trim)
-                    strSegmentId = MyMatrix.GetMarketId(arrSegmentId(index).Trim)
+                    strExchangeId = gobjUtilityEMS.GetExchangeId(strExchId(index).Trim)
+                    strSegmentId = gobjUtilityEMS.GetMarketId(arrSegmentId(index).Trim)
                     strToken = strMarketId(index).Trim
                     ' For example, token 500325, exchange 1 and segment 2 give "500325",
                     ' cSeparator, "1", cSeparator, "2". A repeated key is added only once.
-                    strKey = strToken & cSeparator & strExchangeId & cSeparator & strSegmentId
+                    strKey = strToken & "_" & strExchangeId & "_" & strSegmentId
                     If Not arrMarketKeys.Contains(strKey) Then
                         arrMarketKeys.Add(strKey)
-                        objScript = ReplicationMDB.GetScript(CInt(strExchangeId), CLng(strToken), CInt(strSegmentId))
+                        objScript = gobjUtilityScript.GetScript(CInt(strExchangeId), CLng(strToken), CInt(strSegmentId))
                         ' Scripts not found are left out without a message.
                         If Not objScript Is Nothing Then
                             Me.mScriptCollection.Add(objScript)
@@ -183,7 +183,7 @@ Public Class frmBearish
                 End If
             Next
         Else
-            MyMessage.Show(InvalidPort, MyMatrixAPIName, Text, CustomDialogIcons.Warning)
+            MyMessage.Show(InvalidPort, gstrMyTitle, Text, CustomDialogIcons.Warning)
         End If
     End Sub
 
@@ -202,8 +202,13 @@ Public Class frmBearish
         If Convert.ToInt16(objRecordHelper.getField(0, 0)) = 0 Then
             Me.ctlInheritedList.SetMessage(FromQueue)
         Else
-            MyMessage.Show(objRecordHelper.getField(0, 1), MyMatrixAPIName, Text, CustomDialogIcons.Warning)
+            MyMessage.Show(objRecordHelper.getField(0, 1), gstrMyTitle, Text, CustomDialogIcons.Warning)
         End If
     End Sub
+
+    ''' <summary>Nothing sets these: the group and series lists come from the script store.</summary>
+    Private Shared mblnAnyExchangeSelected, mblnAnySeriesSelected As Boolean
+
+    Private Const InvalidPort As String = "InvalidPort"
 
 End Class

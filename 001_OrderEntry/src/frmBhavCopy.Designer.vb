@@ -54,15 +54,15 @@ Partial Class frmBhavCopy
         Me.ctlSearchControl.LoginDetails = Nothing
         Me.ctlSearchControl.Name = "ctlSearchControl"
         Me.ctlSearchControl.SelectedAccount = ""
-        Me.ctlSearchControl.SelectedBuySell = Constants.UNSELECTED_ID
+        Me.ctlSearchControl.SelectedBuySell = Constants.General.EMPTY
         Me.ctlSearchControl.SelectedDisplayExpiryDate = ""
         Me.ctlSearchControl.SelectedDisplayStrikePrice = ""
         Me.ctlSearchControl.selectedExchange = ""
-        Me.ctlSearchControl.SelectedExchangeId = Constants.UNSELECTED_ID
+        Me.ctlSearchControl.SelectedExchangeId = Constants.General.EMPTY
         Me.ctlSearchControl.SelectedId = ""
         Me.ctlSearchControl.SelectedInstrumentName = ""
         Me.ctlSearchControl.selectedMarket = ""
-        Me.ctlSearchControl.SelectedMarketId = Constants.UNSELECTED_ID
+        Me.ctlSearchControl.SelectedMarketId = Constants.General.EMPTY
         Me.ctlSearchControl.SelectedOptionType = ""
         Me.ctlSearchControl.selectedSegment = ""
         Me.ctlSearchControl.SelectedSegmentId = ""
@@ -163,7 +163,7 @@ Partial Class frmBhavCopy
         Me.ctlInheritedList.Name = "ctlInheritedList"
         Me.ctlInheritedList.RowIndexOfTotals = -1
         Me.ctlInheritedList.SaveCheckBoxColumn = False
-        Me.ctlInheritedList.ScreenId = Constants.UNSELECTED_ID
+        Me.ctlInheritedList.ScreenId = Constants.General.EMPTY
         Me.ctlInheritedList.ShowGetColumnsWidth = False
         Me.ctlInheritedList.ShowSaveSettings = True
         Me.ctlInheritedList.ShowSaveToTextFile = True

@@ -47,8 +47,8 @@ Public Class frmBhavCopy
 
             ' In Visual Basic a string compared with Nothing also matches "", so this rejects an
             ' empty or unselected exchange, and the next check does the same for market.
-            If strParamValue(BhavCopy.Exchange) <> Nothing AndAlso strParamValue(BhavCopy.Exchange) <> Constants.UNSELECTED_ID Then
-                If strParamValue(BhavCopy.Market) <> Nothing AndAlso strParamValue(BhavCopy.Market) <> Constants.UNSELECTED_ID Then
+            If strParamValue(BhavCopy.Exchange) <> Nothing AndAlso strParamValue(BhavCopy.Exchange) <> Constants.General.EMPTY Then
+                If strParamValue(BhavCopy.Market) <> Nothing AndAlso strParamValue(BhavCopy.Market) <> Constants.General.EMPTY Then
                     strParamValue(BhavCopy.InstrumentType) = ctlSearchControl.SelectedInstrumentName
                     strParamValue(BhavCopy.OptionType) = ctlSearchControl.SelectedOptionType
                     strParamValue(BhavCopy.Segment) = ctlSearchControl.SelectedSegmentId
@@ -58,7 +58,7 @@ Public Class frmBhavCopy
 
                     Dim strInput As String
                     ' Slots this form never fills stay Nothing and are passed along with the rest.
-                    strInput = httpRequest(OrderConstants.URL_LIST_BHAVCOPY, strParamName, strParamValue, False, Nothing, False, "")
+                    strInput = GetDataFromServer(OrderConstants.URL_LIST_BHAVCOPY, strParamName, strParamValue, False, Nothing, False, "")
 
                     Dim objBhavCopyMessage As New RecordHelper(strInput)
 
@@ -68,17 +68,17 @@ Public Class frmBhavCopy
                     If Convert.ToInt16(objBhavCopyMessage.getField(0, 0)) = 0 Then
                         ctlInheritedList.SetMessage(objBhavCopyMessage)
                     Else
-                        MyMessage.Show(objBhavCopyMessage.getField(0, 1), MessageType.Error, Text, CustomDialogIcons.Error)
+                        MyMessage.Show(objBhavCopyMessage.getField(0, 1), gstrMyTitle, Text, CustomDialogIcons.Error)
                     End If
                 Else
-                    MyMessage.Show(MessageConstants.ERROR_STR_ENTER_CRITERIA, MessageType.Error, Text, CustomDialogIcons.Error)
+                    MyMessage.Show(ERROR_STR_ENTER_CRITERIA, gstrMyTitle, Text, CustomDialogIcons.Error)
                 End If
             Else
-                MyMessage.Show(MessageConstants.ERROR_STR_ENTER_CRITERIA, MessageType.Error, Text, CustomDialogIcons.Error)
+                MyMessage.Show(ERROR_STR_ENTER_CRITERIA, gstrMyTitle, Text, CustomDialogIcons.Error)
             End If
         Catch ex As Exception
             ' Failures are written to the log and no dialog is shown.
-            WriteToFile(MessageType.Error, Constants.BHAVCOPY_LOAD_ERROR, ex)
+            Infrastructure.Logger.WriteLog(BHAVCOPY_LOAD_ERROR & ex.Message)
         End Try
         ' This sits after the Try so the cursor is reset even when an exception was caught.
         Me.Cursor = Cursors.Default
@@ -95,7 +95,7 @@ Public Class frmBhavCopy
         strParamName(BhavCopy.Market) = SearchConstants.PARAMMARKET
 
         ctlInheritedList.ScreenId = ScreenConstants.SCREEN_LIST_BhavCopy
-        SetDock(Me, pnlSearch, SCREEN_LIST_BhavCopy, 3, ctlInheritedList, dockmanger)
+        큕.퀭.큕(Me, pnlSearch, ScreenConstants.SCREEN_LIST_BhavCopy, 3, ctlInheritedList, dockmanger)
     End Sub
 
     ''' <summary>
@@ -108,7 +108,7 @@ Public Class frmBhavCopy
         Try
             Close()
         Catch ex As Exception
-            WriteToFile(MessageType.Error, BHAVCOPY_LOAD_ERROR, ex)
+            Infrastructure.Logger.WriteLog(BHAVCOPY_LOAD_ERROR & ex.Message)
         End Try
         Me.Cursor = Cursors.Default
     End Sub
@@ -122,4 +122,7 @@ Public Class frmBhavCopy
         ' if exchange or market is not chosen.
         btnFind_Click(Me, New System.EventArgs)
     End Sub
+
+    Private Const BHAVCOPY_LOAD_ERROR As String = "BHAVCOPY_LOAD_ERROR"
+    Private Const ERROR_STR_ENTER_CRITERIA As String = "ERROR_STR_ENTER_CRITERIA"
 End Class

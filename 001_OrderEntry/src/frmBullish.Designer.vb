@@ -81,7 +81,7 @@ Partial Class frmBullish
         Me.ctlInheritedList.Size = New System.Drawing.Size(507, 318)
         Me.ctlInheritedList.stopFlicker = False
         Me.ctlInheritedList.TabIndex = 0
-        Me.ctlInheritedList.Title = TITLE
+        Me.ctlInheritedList.Title = a.fn.퀰큣()
         Me.ctlInheritedList.TotalIncluded = False
         Me.ctlInheritedList.UseCompatibleStateImageBehavior = False
         Me.ctlInheritedList.View = System.Windows.Forms.View.Details

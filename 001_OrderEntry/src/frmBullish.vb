@@ -62,12 +62,12 @@ Public Class frmBullish
 
     Private Sub SetStaticControlValues()
 
-        UtilityEMS.FillExchangeCombo(cboExchange, False)
-        UtilityEMS.FillMarketCombo(cboMarket, False)
-        UtilityEMS.FillSegmentCombo(cboSegment, False, False)
+        gobjUtilityEMS.FillExchangeCombo(cboExchange, False)
+        gobjUtilityEMS.FillMarketCombo(cboMarket, False)
+        gobjUtilityEMS.FillSegmentCombo(cboSegment, False, False)
         ' The combo events are already wired, so if this changes the selection, the exchange and
         ' market handlers run during construction.
-        UtilityEMS.SetExchangeId(cboExchange, UtilityEMS.GetExchangeId(BOLT))
+        gobjUtilityEMS.SetExchangeId(cboExchange, gobjUtilityEMS.GetExchangeId(Constants.General.EX_ZALVITRO_VALUE))
 
 
     End Sub
@@ -83,24 +83,24 @@ Public Class frmBullish
         ' Nothing.
         ReDim strParams(9)
         ReDim strValues(9)
-        strParams(Parameters.ExchangeId) = EXCHANGE
-        strValues(Parameters.ExchangeId) = UtilityEMS.GetExchangeId(cboExchange)
-        strParams(Parameters.SegmentId) = SEGMENT
-        strValues(Parameters.SegmentId) = UtilityEMS.GetSegmentId(cboSegment)
-        strParams(Parameters.Market) = MARKET
-        strValues(Parameters.Market) = UtilityEMS.GetMarketId(cboMarket)
-        strParams(Parameters.GROUP) = GROUP
+        strParams(Parameters.ExchangeId) = Constants.TopGainerBean.f_ExId
+        strValues(Parameters.ExchangeId) = gobjUtilityEMS.GetExchangeId(cboExchange)
+        strParams(Parameters.SegmentId) = Constants.TopGainerBean.f_SegmentId
+        strValues(Parameters.SegmentId) = gobjUtilityEMS.GetSegmentId(cboSegment)
+        strParams(Parameters.Market) = Constants.TopGainerBean.f_Market
+        strValues(Parameters.Market) = gobjUtilityEMS.GetMarketId(cboMarket)
+        strParams(Parameters.GROUP) = a.fn.퀵퀪()
         strValues(Parameters.GROUP) = cboGroupSeries.Text
         strParams(Parameters.Top) = TOP_STOCKS
         strValues(Parameters.Top) = CboTop.Text
         ' The High slot carries the action type, not a price level.
-        strParams(Parameters.High) = ACTION_TYPE
-        strValues(Parameters.High) = ADVANCE2
+        strParams(Parameters.High) = a.fn.퀁퀅()
+        strValues(Parameters.High) = ScannerRequests.VALUE_ADVANCE
         objResponseHandler = AddressOf HandleSnapShots
         Try
-            SendHTTPRequest(scanning, strParams, strValues, False, objResponseHandler, False, TITLE)
+            GetDataFromServer(ScannerRequests.BULLISH, strParams, strValues, False, objResponseHandler, False, a.fn.퀰큣())
         Catch exp As Exception
-            MyMessage.Show(exp.Message, myWindow, Me.Text, CustomDialogIcons.Critical)
+            MyMessage.Show(exp.Message, gstrMyTitle, Me.Text, CustomDialogIcons.Critical)
         End Try
     End Sub
 
@@ -120,7 +120,7 @@ Public Class frmBullish
         cboGroupSeries.Visible = False
         CboTop.SelectedIndex = CboTop.FindString(TOP_STOCK_10)
 
-        SetTitleBar(Me, pnlSearch, MyText, 3, ctlInheritedList, dockmanger)
+        큕.퀭.큕(Me, pnlSearch, MyText, 3, ctlInheritedList, dockmanger)
 
         If cboGroupSeries.Items.Count > 0 Then
             cboGroupSeries.SelectedIndex = 0
@@ -142,7 +142,7 @@ Public Class frmBullish
     Private Sub cboExchage_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboExchange.SelectedIndexChanged
 
 
-        UtilityEMS.OnExchangesChanged(cboExchange, cboMarket, cboSegment, False, Nothing, False)
+        gobjUtilityEMS.OnExchangesChanged(cboExchange, cboMarket, cboSegment, False, Nothing, False)
         ' This throws if the market list came back empty, and it refreshes the group or series
         ' list through the market handler.
         cboMarket.SelectedIndex = 0
@@ -151,12 +151,12 @@ Public Class frmBullish
 
     Private Sub cboMarket_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboMarket.SelectedIndexChanged
 
-        UtilityEMS.OnMarketChanged(cboExchange, cboMarket, cboSegment, False, Nothing, False)
+        gobjUtilityEMS.OnMarketChanged(cboExchange, cboMarket, cboSegment, False, Nothing, False)
         ' The old list is cleared first, so an equity market on another exchange leaves the combo
         ' visible but empty.
         cboGroupSeries.DataSource = Nothing
 
-        If Not cboMarket.Text.Equals(MKT_EQUITY) Then
+        If Not cboMarket.Text.Equals(Constants.General.MKT_EQUITY) Then
 
             lblGroupSeries.Visible = False
             cboGroupSeries.Visible = False
@@ -165,18 +165,18 @@ Public Class frmBullish
             lblGroupSeries.Visible = True
             cboGroupSeries.Visible = True
 
-            If cboExchange.Text.Equals(EXCHANGE_BSEVALUE) Then
+            If cboExchange.Text.Equals(Constants.General.EX_ZALVITRO) Then
 
-                lblGroupSeries.Text = GROUP
-                cboGroupSeries.DataSource = ScripMaster.GetDistinctGroup(CInt(Constants.General.EX_ZALVITRO_VALUE), CInt(Constants.General.MKT_EQUITY_VALUE), True, True)
+                lblGroupSeries.Text = a.fn.퀵퀪()
+                cboGroupSeries.DataSource = gobjUtilityScript.GetDistinctGroup(CInt(Constants.General.EX_ZALVITRO_VALUE), CInt(Constants.General.MKT_EQUITY_VALUE), True, True)
 
-            ElseIf cboExchange.Text.Equals(EXCHANGE_NSENAME) Then
+            ElseIf cboExchange.Text.Equals(Constants.General.EX_NSE) Then
 
-                lblGroupSeries.Text = SERIES
-                If BlnFilterNseSeriesWithBhavData OrElse FilterIndSeriesAfterBhavPickup Then
-                    cboGroupSeries.DataSource = BhavScripMaster.GetDistinctSeries(False)
+                lblGroupSeries.Text = a.fn.퀈큩()
+                If mblnAnyExchangeSelected OrElse mblnAnySeriesSelected Then
+                    cboGroupSeries.DataSource = gobjUtilityScript.GetDistinctSeries(False)
                 Else
-                    cboGroupSeries.DataSource = ScripMaster.GetDistinctSeries(False)
+                    cboGroupSeries.DataSource = gobjUtilityScript.GetDistinctSeries(False)
                 End If
 
             End If
@@ -200,8 +200,8 @@ Public Class frmBullish
 
                 If PobjScripts.Count > 0 Then
 
-                    PobjSearchEventArgs = New SearchEventArgs(PobjScripts, Nothing, TITLE)
-                    PobjTempMW = New TemporaryMW(NAME_LIST_MARKETWATCH, PobjSearchEventArgs, MARKETDEPTHBYORDER, False, False, True)
+                    PobjSearchEventArgs = New SearchEventArgs(PobjScripts, Nothing, a.fn.퀰큣())
+                    PobjTempMW = New TemporaryMW(a.fn.큟큳(), PobjSearchEventArgs, a.fn.큨퀜(), False, False, True)
 
 
                 End If
@@ -226,16 +226,16 @@ Public Class frmBullish
         Dim strKey As String
 
         ' The three arrays are read as parallel, where index i is the same selected row in each.
-        strExchanges = ctlInheritedList.GetAllTheSelectedValues(CType(MyBase.GetValue(KeyMapConstants.EXCHANGE, TITLE), FormColumnMap).ActualColumnName)
+        strExchanges = ctlInheritedList.GetAllTheSelectedValues(CType(MyBase.GetValue(KeyMapConstants.EXCHANGE, a.fn.퀰큣()), FormColumnMap).ActualColumnName)
         strMarkets = ctlInheritedList.GetAllTheSelectedValues(TOKEN)
-        strScriptIds = ctlInheritedList.GetAllTheSelectedValues(CType(MyBase.GetValue(KeyMapConstants.TOKEN, TITLE), FormColumnMap).ActualColumnName)
+        strScriptIds = ctlInheritedList.GetAllTheSelectedValues(CType(MyBase.GetValue(KeyMapConstants.TOKEN, a.fn.퀰큣()), FormColumnMap).ActualColumnName)
 
         PobjScripts = New ScriptCollection
 
         ' Only the first entry is checked; in that case PobjScripts stays empty, so no market
         ' watch is built.
         If strExchanges(0) Is Nothing OrElse strMarkets(0) Is Nothing OrElse strScriptIds(0) Is Nothing Then
-            MyMessage.Show(SELECT_STOCK, myWindow, Me.Text, CustomDialogIcons.FTAlerter)
+            MyMessage.Show(a.fn.퀠큆(), gstrMyTitle, Me.Text, CustomDialogIcons.FTAlerter)
             Exit Sub
         End If
 
@@ -246,18 +246,18 @@ Public Class frmBullish
             If strExchanges(count).Trim.Length > 0 AndAlso strMarkets(count).Trim.Length > 0 AndAlso _
                 strScriptIds(count).Trim.Length > 0 Then
 
-                strExchangeId = UtilityEMS.GetExchangeId(strExchanges(count).Trim)
-                strMarket = UtilityEMS.GetMarketId(strMarkets(count).Trim)
+                strExchangeId = gobjUtilityEMS.GetExchangeId(strExchanges(count).Trim)
+                strMarket = gobjUtilityEMS.GetMarketId(strMarkets(count).Trim)
                 strScript = strScriptIds(count).Trim
                 ' The key is script, exchange id and market id joined by PIPE, so a stock selected
                 ' twice is added once.
-                strKey = strScript & PIPE & strExchangeId & PIPE & strMarket
+                strKey = strScript & Constants.General.DELIMITER_FIELD & strExchangeId & Constants.General.DELIMITER_FIELD & strMarket
 
                 If Not aryListOfScripts.Contains(strKey) Then
 
                     aryListOfScripts.Add(strKey)
                     ' CInt and CLng throw on non-numeric ids.
-                    objScriptHelper = ScripMaster.GetScript(CInt(strExchangeId), CLng(strScript), CInt(strMarket))
+                    objScriptHelper = gobjUtilityScript.GetScript(CInt(strExchangeId), CLng(strScript), CInt(strMarket))
 
                     ' Scripts missing from the master are dropped, but their key stays recorded.
                     If Not objScriptHelper Is Nothing Then
@@ -291,12 +291,19 @@ Public Class frmBullish
 
         ' A result of 0 means success, and the whole response goes to the list; otherwise the
         ' server's result text is shown.
-        If Convert.ToInt16(objrecordBreadth.getField(Recordtype.Indicator, FieldIndicator.iRESULT)) = 0 Then
+        If Convert.ToInt16(objrecordBreadth.getField(0, 0)) = 0 Then
             ctlInheritedList.SetMessage(strResponseString)
         Else
-            MyMessage.Show(objrecordBreadth.getField(Recordtype.Indicator, FieldIndicator.iRESULT_TEXT), myWindow, Me.Text, CustomDialogIcons.FTAlerter)
+            MyMessage.Show(objrecordBreadth.getField(0, 1), gstrMyTitle, Me.Text, CustomDialogIcons.FTAlerter)
         End If
 
     End Sub
 #End Region
+
+    ''' <summary>Nothing sets these: the group and series lists come from the script store.</summary>
+    Private Shared mblnAnyExchangeSelected, mblnAnySeriesSelected As Boolean
+
+    Private Const TOP_STOCK_10 As String = "10"
+    Private Const TOP_STOCKS As String = "TOP_STOCKS"
+    Private Const TOKEN As String = "TOKEN"
 End Class

@@ -14,10 +14,10 @@ Public Class frmCorporateAnalysis
 
         Me.cboActions.Focus()
 
-        If LSExchange.IsScripMasterLoaded OrElse LSExchange.IsContractFileLoaded Then
-            Me.txtSymbol.ChoiceswithBlank = LSExchange.oScripMaster.GetScriptSymbols(Constants.General.EX_NSE_VALUE, Constants.General.MKT_EQUITY_VALUE, "", "", False, False)
+        If (gobjUtilityScript IsNot Nothing) OrElse False Then
+            Me.txtSymbol.ChoiceswithBlank = gobjUtilityScript.GetScriptSymbols(Constants.General.EX_NSE_VALUE, Constants.General.MKT_EQUITY_VALUE, "", "", False, False)
         Else
-            Me.txtSymbol.ChoiceswithBlank = LSExchange.oContractMaster.GetScriptSymbols(Constants.General.EX_NSE_VALUE, Constants.General.MKT_EQUITY_VALUE, "", "", False, False, "", "")
+            Me.txtSymbol.ChoiceswithBlank = gobjUtilityScript.GetScriptSymbols(Constants.General.EX_NSE_VALUE, Constants.General.MKT_EQUITY_VALUE, "", "", False, False, "", "")
         End If
 
         Try
@@ -60,7 +60,7 @@ Public Class frmCorporateAnalysis
             Dim lsMArray(5) As String 'HAVING 6 PARAMS
             Dim lsMValueArray(5) As String
 
-            lsMArray(0) = SocketConstants.M_ACTION_TYPE
+            lsMArray(0) = "ActionType"
             lsMValueArray(0) = Me.cboActions.Text.Trim()
 
             lsMArray(1) = "Symbol"
@@ -74,7 +74,7 @@ Public Class frmCorporateAnalysis
                 lsMValueArray(2) = Constants.General.C_NO
             End If
 
-            lsMessage = LSExchange.BuildMessageExServer(SocketConstants.F_GET_CORPORATE_ANALYSIS_QUERY, lsMArray, lsMValueArray, False, Nothing, False, "")
+            lsMessage = GetDataFromServer(ScannerRequests.CORPORATE_ANALYSIS, lsMArray, lsMValueArray, False, Nothing, False, "")
             oRecHelper = New RecordSplitter.RecordHelper(lsMessage)
 
             ' Field (0,0) of the reply is the status flag; the list only receives the reply when
@@ -98,6 +98,12 @@ Public Class frmCorporateAnalysis
         ' Reached after success or a caught exception; the failure branch resets the cursor itself
         ' because Exit Sub skips this line.
         Me.Cursor = Cursors.Default
+    End Sub
+
+
+    ''' <summary>Sets the panel's font to the given size, keeping its face.</summary>
+    Private Sub ScreenDimensioned(ByVal pobjPanel As Control, ByVal pdecSize As Decimal)
+        pobjPanel.Font = New Font(pobjPanel.Font.FontFamily, CSng(pdecSize))
     End Sub
 
 End Class

@@ -23,7 +23,7 @@ Partial Class frmExchangeAdminReport
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(frmReportsClient))
+        Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(frmExchangeAdminReport))
         Me.ctlWebBrowser1 = New AxSHDocVw.AxWebBrowser
         Me.SuspendLayout()
         '

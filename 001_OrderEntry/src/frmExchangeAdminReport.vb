@@ -58,7 +58,7 @@ Public Class frmExchangeAdminReport
             queryString = configSettings.GetValue("querystring", GetType(System.String))
             userLoginIdString = configSettings.GetValue("userloginid", GetType(System.String))
 
-            If Constants.IsDeploymentVersionTest Then
+            If False Then
                 tempRptUrl = "https://" & HTTPHelper.ServerCurrent
             Else
                 tempRptUrl = "https://" & HTTPHelper.ServerCurrent
@@ -68,12 +68,12 @@ Public Class frmExchangeAdminReport
             ' both the prefix and the value.
             If queryString.Trim <> "" Then
                 tempRptUrl &= queryString
-                tempRptUrl &= Bolt_BE_ZALROROLib.GatewayInterface9089.LoginKeyValue
+                tempRptUrl &= gobjUtilityLoginDetails.LoginKeyValue
             End If
 
             If userLoginIdString.Trim <> "" Then
                 tempRptUrl &= userLoginIdString
-                tempRptUrl &= Bolt_BE_ZALROROLib.GatewayInterface9089.UserLoginId
+                tempRptUrl &= gobjUtilityLoginDetails.UserLoginId
             End If
 
         Catch ex As Exception

@@ -34,7 +34,7 @@ Public Class frmExchangeAdminReportUSE
             Logger.WriteLog("" & ex.Message)
         End Try
         OpenReportOnFastTrade()
-        DockSearchPanel(Me, pnlSearch, "", 3, Nothing, dockmanger)
+        큕.퀭.큕(Me, pnlSearch, "", 3, Nothing, dockmanger)
     End Sub
     Public Sub OpenReport()
         If ExchangeadminUSEReportBL Then
@@ -62,11 +62,11 @@ Public Class frmExchangeAdminReportUSE
 
             If Temp_Login.Trim <> "" Then
                 ExchangeadminUSEReportSTR += Temp_Login
-                ExchangeadminUSEReportSTR += quLoginKey.LoginKeyValue
+                ExchangeadminUSEReportSTR += gobjUtilityLoginDetails.LoginKeyValue
             End If
             If Temp_UserId.Trim <> "" Then
                 ExchangeadminUSEReportSTR += Temp_UserId
-                ExchangeadminUSEReportSTR += quLoginKey.UserLoginId
+                ExchangeadminUSEReportSTR += gobjUtilityLoginDetails.UserLoginId
             End If
         Catch ex As Exception
             ' A failure leaves the address as far as it was built.
@@ -89,7 +89,7 @@ Public Class frmExchangeAdminReportUSE
         TabinxID = tabcontol.SelectedIndex
         Dim ParamName(5) As String, ParamVal(5) As String
         If txtmemberID.Text.Trim.Length = 0 Then
-            MyMessage.Show("", quNAME, Text, CustomDialogIcons.Information)
+            MyMessage.Show("", gstrMyTitle, Text, CustomDialogIcons.Information)
             btnFind.Enabled = True
             Return
         End If
@@ -155,7 +155,7 @@ Public Class frmExchangeAdminReportUSE
             Dim AddressOf1 As Object = Nothing
             AddressOf1 = New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf ClientSideResponseReturned)
             If Not AddressOf1 Is Nothing Then
-                ExecuteAsync(Url, Param, value, False, AddressOf1, False, "")
+                GetDataFromServer(Url, Param, value, False, AddressOf1, False, "")
                 Return True
             Else
                 Return False
@@ -196,7 +196,7 @@ Public Class frmExchangeAdminReportUSE
 
             Else
 
-                MyMessage.Show(RecordHelperObj.getField(0, 1), quNAME, Text, CustomDialogIcons.Information)
+                MyMessage.Show(RecordHelperObj.getField(0, 1), gstrMyTitle, Text, CustomDialogIcons.Information)
 
             End If
         Catch ex As Exception
@@ -210,28 +210,28 @@ Public Class frmExchangeAdminReportUSE
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         If ctlInheritedListOrder.SelectedItems.Count = 0 Then
 
-            MyMessage.Show("", quNAME, Text, CustomDialogIcons.Information)
+            MyMessage.Show("", gstrMyTitle, Text, CustomDialogIcons.Information)
             Return
         End If
-        If MyMessage.Show("", quNAME, Text, CustomDialogButtons.YesNo, CustomDialogIcons.Information) = CustomDialogResults.Yes Then
+        If MyMessage.Show("", gstrMyTitle, Text, CustomDialogButtons.YesNo, CustomDialogIcons.Information) = CustomDialogResults.Yes Then
 
             Dim ParamName(3) As String, ParamVal(3) As String
             ParamName(0) = "OrderRequestIds"
             ParamVal(0) = ReturnList(False, False)
             ' No callback is passed, so the result of the cancel is not shown and the order list
             ' is not refreshed.
-            ExecuteAsync("", ParamName, ParamVal, False, Nothing, False, "")
+            GetDataFromServer("", ParamName, ParamVal, False, Nothing, False, "")
         Else
             Return
         End If
     End Sub
     Private Sub btnCancelAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancelAll.Click
-        If MyMessage.Show("", quNAME, Text, CustomDialogButtons.YesNo, CustomDialogIcons.Information) = CustomDialogResults.Yes Then
+        If MyMessage.Show("", gstrMyTitle, Text, CustomDialogButtons.YesNo, CustomDialogIcons.Information) = CustomDialogResults.Yes Then
 
             Dim ParamName(3) As String, ParamVal(3) As String
             ParamName(0) = "OrderRequestIds"
             ParamVal(0) = ReturnList(True, False)
-            ExecuteAsync("", ParamName, ParamVal, False, Nothing, False, "")
+            GetDataFromServer("", ParamName, ParamVal, False, Nothing, False, "")
         Else
             Return
         End If
@@ -239,17 +239,17 @@ Public Class frmExchangeAdminReportUSE
     End Sub
     Private Sub btnSquareoff_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSquareoff.Click
         If ctlInheritedListNetPosition.SelectedItems.Count = 0 Then
-            MyMessage.Show("", quNAME, Text, CustomDialogIcons.Information)
+            MyMessage.Show("", gstrMyTitle, Text, CustomDialogIcons.Information)
             Return
         End If
-        If MyMessage.Show("", quNAME, Text, CustomDialogButtons.YesNo, CustomDialogIcons.Information) = CustomDialogResults.Yes Then
+        If MyMessage.Show("", gstrMyTitle, Text, CustomDialogButtons.YesNo, CustomDialogIcons.Information) = CustomDialogResults.Yes Then
 
             Dim ParamName(3) As String, ParamVal(3) As String
             ParamName(0) = "OrderRequestIds"
             ' Sends the chosen net position rows' ID column under the same OrderRequestIds name
             ' used for cancels.
             ParamVal(0) = ReturnList(False, True)
-            ExecuteAsync("", ParamName, ParamVal, False, Nothing, False, "")
+            GetDataFromServer("", ParamName, ParamVal, False, Nothing, False, "")
         Else
             Return
         End If
@@ -330,4 +330,7 @@ Public Class frmExchangeAdminReportUSE
         End If
         Return ""
     End Function
+
+    ''' <summary>Nothing sets this: the report address is built on the application server.</summary>
+    Private quUseServerIP As Boolean
 End Class

@@ -33,11 +33,11 @@ Public Class frmListGappingDownToday
     End Enum
 
     Private Sub InitExchangeCombos()
-        UtilitiesEMS.FillExchangeCombo(CType(cboExchange, ComboBox), True)
-        UtilitiesEMS.FillMarketCombo(CType(cboMarket, ComboBox), True)
+        gobjUtilityEMS.FillExchangeCombo(CType(cboExchange, ComboBox), True)
+        gobjUtilityEMS.FillMarketCombo(CType(cboMarket, ComboBox), True)
 
-        UtilitiesEMS.FillSegmentCombo(CType(cboSegment, ComboBox), True, False)
-        UtilitiesEMS.SetExchangeId(CType(cboExchange, ComboBox), UtilitiesEMS.GetExchangeId(DefaultExchangeId))
+        gobjUtilityEMS.FillSegmentCombo(CType(cboSegment, ComboBox), True, False)
+        gobjUtilityEMS.SetExchangeId(CType(cboExchange, ComboBox), gobjUtilityEMS.GetExchangeId(Constants.General.EX_ZALVITRO_VALUE))
     End Sub
 
 #Region "Methods"
@@ -50,22 +50,22 @@ Public Class frmListGappingDownToday
         ReDim pctlKeys(9)
         ReDim pctlValues(9)
 
-        pctlKeys(Parameters.ExchangeId) = ParameterConstants.EXCHANGE
-        pctlValues(Parameters.ExchangeId) = UtilitiesEMS.GetExchangeId(CType(cboExchange, ComboBox))
+        pctlKeys(Parameters.ExchangeId) = Constants.TopGainerBean.f_ExId
+        pctlValues(Parameters.ExchangeId) = gobjUtilityEMS.GetExchangeId(CType(cboExchange, ComboBox))
 
-        pctlKeys(Parameters.SegmentId) = ParameterConstants.SEGMENT
-        pctlValues(Parameters.SegmentId) = UtilitiesEMS.GetSegmentId(CType(cboSegment, ComboBox))
+        pctlKeys(Parameters.SegmentId) = Constants.TopGainerBean.f_SegmentId
+        pctlValues(Parameters.SegmentId) = gobjUtilityEMS.GetSegmentId(CType(cboSegment, ComboBox))
 
-        pctlKeys(Parameters.Market) = ParameterConstants.MARKET
-        pctlValues(Parameters.Market) = UtilitiesEMS.GetMarketId(CType(Me.cboMarket, ComboBox))
+        pctlKeys(Parameters.Market) = Constants.TopGainerBean.f_Market
+        pctlValues(Parameters.Market) = gobjUtilityEMS.GetMarketId(CType(Me.cboMarket, ComboBox))
 
-        pctlKeys(Parameters.GROUP) = ParameterConstants.GROUP_NAME
+        pctlKeys(Parameters.GROUP) = a.fn.퀵퀪()
         pctlValues(Parameters.GROUP) = Me.cboGroupSeries.Text
 
-        pctlKeys(Parameters.Top) = ParameterConstants.TOP_QUANTITY
+        pctlKeys(Parameters.Top) = a.fn.큖퀯()
         pctlValues(Parameters.Top) = CboTop.Text
 
-        pctlKeys(Parameters.High) = ParameterConstants.ALERTVALUE
+        pctlKeys(Parameters.High) = a.fn.퀁퀅()
         pctlValues(Parameters.High) = General.LOW
 
         Dim pResponse As New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf ReceivedResponse)
@@ -73,9 +73,9 @@ Public Class frmListGappingDownToday
         Try
             ' The result comes back through ReceivedResponse. Only failures raised while sending
             ' are shown here.
-            SendRequest(WebFiles.DOWN_TRENDING_STOCKS, pctlKeys, pctlValues, False, pResponse, False, "")
+            GetDataFromServer(ScannerRequests.GAPPING_DOWN_TODAY, pctlKeys, pctlValues, False, pResponse, False, "")
         Catch ex As Exception
-            MyMessage.Show(ex.Message, GetApplicationPath, Me.Text, CustomDialogIcons.ERROR_ICON)
+            MyMessage.Show(ex.Message, gstrMyTitle, Me.Text, CustomDialogIcons.ERROR_ICON)
         End Try
     End Sub
 
@@ -86,8 +86,8 @@ Public Class frmListGappingDownToday
         FillListView()
         lblGroupSeries.Visible = False
         cboGroupSeries.Visible = False
-        CboTop.SelectedIndex = CboTop.FindString(ParameterConstants.ACTIVE_MARKET)
-        AddControlOnPanel(Me, pnlSearch, "Down Trending Stocks", 3, ctlInheritedList, dockmanger)
+        CboTop.SelectedIndex = CboTop.FindString(a.fn.큖퀷())
+        큕.퀭.큕(Me, pnlSearch, "Down Trending Stocks", 3, ctlInheritedList, dockmanger)
         cboGroupSeries.SelectedValue = 0
     End Sub
 
@@ -115,32 +115,32 @@ Public Class frmListGappingDownToday
 #Region "Exchange Handler"
 
     Private Sub cboExchange_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboExchange.SelectedIndexChanged
-        UtilitiesEMS.OnExchangesChanged(CType(Me.cboExchange, ComboBox), CType(Me.cboMarket, ComboBox), CType(Me.cboSegment, ComboBox), True, Nothing, False)
+        gobjUtilityEMS.OnExchangesChanged(CType(Me.cboExchange, ComboBox), CType(Me.cboMarket, ComboBox), CType(Me.cboSegment, ComboBox), True, Nothing, False)
     End Sub
 
     Private Sub cboMarket_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboMarket.SelectedIndexChanged
-        UtilitiesEMS.OnMarketChanged(CType(Me.cboExchange, ComboBox), CType(Me.cboMarket, ComboBox), CType(Me.cboSegment, ComboBox), False, Nothing, False)
+        gobjUtilityEMS.OnMarketChanged(CType(Me.cboExchange, ComboBox), CType(Me.cboMarket, ComboBox), CType(Me.cboSegment, ComboBox), False, Nothing, False)
         ' Cleared before the market check so that a non-equity market, or an exchange other than
         ' ZALVITRO or NSE, is left with no stale group or series list.
         cboGroupSeries.DataSource = Nothing
-        If Not cboMarket.Text.Equals(ParameterConstants.EQUITY) Then
+        If Not cboMarket.Text.Equals(Constants.General.MKT_EQUITY) Then
             lblGroupSeries.Visible = False
             cboGroupSeries.Visible = False
         Else
             lblGroupSeries.Visible = True
             cboGroupSeries.Visible = True
 
-            If cboExchange.Text.Equals(ParameterConstants.ZALVITRO) Then
+            If cboExchange.Text.Equals(Constants.General.EX_ZALVITRO) Then
 
                 lblGroupSeries.Text = "Group"
-                cboGroupSeries.DataSource = MainScriptCollection.GetDistinctGroup(Constants.General.EX_ZALVITRO_VALUE, Constants.General.MKT_EQUITY_VALUE, True, True)
-            ElseIf cboExchange.Text.Equals(ParameterConstants.NSE) Then
+                cboGroupSeries.DataSource = gobjUtilityScript.GetDistinctGroup(Constants.General.EX_ZALVITRO_VALUE, Constants.General.MKT_EQUITY_VALUE, True, True)
+            ElseIf cboExchange.Text.Equals(Constants.General.EX_NSE) Then
                 lblGroupSeries.Text = "Series"
                 ' The alternate collection is used if either flag is set.
-                If UseAlternateCollection OrElse UseAlternateCollectionForNse Then
-                    cboGroupSeries.DataSource = AlternateScriptCollection.GetDistinctSeries(False)
+                If mblnAnyExchangeSelected OrElse mblnAnySeriesSelected Then
+                    cboGroupSeries.DataSource = gobjUtilityScript.GetDistinctSeries(False)
                 Else
-                    cboGroupSeries.DataSource = MainScriptCollection.GetDistinctSeries(False)
+                    cboGroupSeries.DataSource = gobjUtilityScript.GetDistinctSeries(False)
                 End If
             End If
         End If
@@ -179,7 +179,7 @@ Public Class frmListGappingDownToday
         Dim ls As New System.Collections.ArrayList
 
         lstrExchangeIds = Me.ctlInheritedList.GetAllTheSelectedValues(CType(MyBase.GetValue(KeyMapConstants.EXCHANGE, ""), FormColumnMap).ActualColumnName)
-        lstrMarketNames = Me.ctlInheritedList.GetAllTheSelectedValues(ColumnConstants_Fields.Market)
+        lstrMarketNames = Me.ctlInheritedList.GetAllTheSelectedValues(a.fn.큵큑())
         lstrTokens = Me.ctlInheritedList.GetAllTheSelectedValues(CType(MyBase.GetValue(KeyMapConstants.TOKEN, ""), FormColumnMap).ActualColumnName)
 
         ' A fresh collection on every call, so nothing from an earlier watch carries over. On the
@@ -189,7 +189,7 @@ Public Class frmListGappingDownToday
         ' Only the first entry of each array is checked. Nothing there is taken to mean no row is
         ' selected.
         If lstrExchangeIds(0) Is Nothing OrElse lstrMarketNames(0) Is Nothing OrElse lstrTokens(0) Is Nothing Then
-            MyMessage.Show(ControlMessages.SELECT_ROW_CREATE_MW, GetApplicationPath, Me.Text, CustomDialogIcons.WARNING_ICON)
+            MyMessage.Show(a.fn.퀠큆(), gstrMyTitle, Me.Text, CustomDialogIcons.WARNING_ICON)
             Exit Sub
         End If
         For lintCounter As Integer = 0 To lstrExchangeIds.Length - 1
@@ -197,20 +197,20 @@ Public Class frmListGappingDownToday
             ' A row with any blank field is skipped rather than rejected.
             If lstrExchangeIds(lintCounter).Trim.Length > 0 AndAlso lstrMarketNames(lintCounter).Trim.Length > 0 AndAlso lstrTokens(lintCounter).Trim.Length > 0 Then
 
-                lstrExchangeId = UtilitiesEMS.GetExchangeId(lstrExchangeIds(lintCounter).Trim)
+                lstrExchangeId = gobjUtilityEMS.GetExchangeId(lstrExchangeIds(lintCounter).Trim)
 
-                lstrMarketId = UtilitiesEMS.GetMarketId(lstrMarketNames(lintCounter).Trim)
+                lstrMarketId = gobjUtilityEMS.GetMarketId(lstrMarketNames(lintCounter).Trim)
                 lstrToken = lstrTokens(lintCounter).Trim
 
                 ' For example, token 123, exchange 1 and market 2 give "123_1_2".
-                strToBeVerified = lstrToken & SharedConstants.UNDERSCORE & lstrExchangeId & SharedConstants.UNDERSCORE & lstrMarketId
+                strToBeVerified = lstrToken & "_" & lstrExchangeId & "_" & lstrMarketId
 
                 ' The same script selected twice is added once.
                 If Not ls.Contains(strToBeVerified) Then
                     ls.Add(strToBeVerified)
 
                     ' CInt and CLng throw if the ids or the token are not numeric.
-                    pScript = MainScriptCollection.GetScript(CInt(lstrExchangeId), CLng(lstrToken), CInt(lstrMarketId))
+                    pScript = gobjUtilityScript.GetScript(CInt(lstrExchangeId), CLng(lstrToken), CInt(lstrMarketId))
 
                     ' Scripts not found in MainScriptCollection are dropped without notice.
                     If Not pScript Is Nothing Then
@@ -245,7 +245,7 @@ Public Class frmListGappingDownToday
         If Convert.ToInt16(prh.getField(0, 0)) = 0 Then
             ctlInheritedList.SetMessage(httpResponse)
         Else
-            MyMessage.Show(prh.getField(0, 1), GetApplicationPath, Me.Text, CustomDialogIcons.WARNING_ICON)
+            MyMessage.Show(prh.getField(0, 1), gstrMyTitle, Me.Text, CustomDialogIcons.WARNING_ICON)
         End If
 
 
@@ -258,4 +258,7 @@ Public Class frmListGappingDownToday
     Private mScriptCollection As Utilities.ScriptCollection
 
 #End Region
+
+    ''' <summary>Nothing sets these: the group and series lists come from the script store.</summary>
+    Private Shared mblnAnyExchangeSelected, mblnAnySeriesSelected As Boolean
 End Class

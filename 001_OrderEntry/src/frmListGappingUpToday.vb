@@ -30,13 +30,13 @@ Partial Public Class frmListGappingUpToday
 
     'Fill all comboes with its respective values.
     Private Sub InitExchangeSegmentMarket()
-        UtilityExecution.FillExchangeCombo(CType(Me.cboExchange, ComboBox), True)
+        gobjUtilityEMS.FillExchangeCombo(CType(Me.cboExchange, ComboBox), True)
 
-        UtilityExecution.FillMarketCombo(CType(Me.cboMarket, ComboBox), True)
+        gobjUtilityEMS.FillMarketCombo(CType(Me.cboMarket, ComboBox), True)
 
-        UtilityExecution.FillSegmentCombo(CType(Me.cboSegment, ComboBox), True, False)
+        gobjUtilityEMS.FillSegmentCombo(CType(Me.cboSegment, ComboBox), True, False)
 
-        UtilityExecution.SetExchangeId(CType(Me.cboExchange, ComboBox), UtilityExecution.GetExchangeId(GLOBAL_DEFAULT_COUNTRY_IND))
+        gobjUtilityEMS.SetExchangeId(CType(Me.cboExchange, ComboBox), gobjUtilityEMS.GetExchangeId(Constants.General.EX_ZALVITRO_VALUE))
 
     End Sub
 
@@ -49,30 +49,30 @@ Partial Public Class frmListGappingUpToday
         ' ExchangeId through High are set; the other slots stay Nothing.
         Dim arrParams(9), arrValues(9) As String
 
-        arrParams(Parameters.ExchangeId) = ScreenRequestStrings.PARAM_EXCHANGE
-        arrValues(Parameters.ExchangeId) = UtilityExecution.GetExchangeId(CType(Me.cboExchange, ComboBox))
-        arrParams(Parameters.SegmentId) = ScreenRequestStrings.PARAM_SEGMENT
-        arrValues(Parameters.SegmentId) = UtilityExecution.GetSegmentId(CType(Me.cboSegment, ComboBox))
-        arrParams(Parameters.Market) = ScreenRequestStrings.PARAM_MARKET
-        arrValues(Parameters.Market) = UtilityExecution.GetMarketId(CType(Me.cboMarket, ComboBox))
-        arrParams(Parameters.GROUP) = ScreenRequestStrings.PARAM_GROUP
+        arrParams(Parameters.ExchangeId) = Constants.TopGainerBean.f_ExId
+        arrValues(Parameters.ExchangeId) = gobjUtilityEMS.GetExchangeId(CType(Me.cboExchange, ComboBox))
+        arrParams(Parameters.SegmentId) = Constants.TopGainerBean.f_SegmentId
+        arrValues(Parameters.SegmentId) = gobjUtilityEMS.GetSegmentId(CType(Me.cboSegment, ComboBox))
+        arrParams(Parameters.Market) = Constants.TopGainerBean.f_Market
+        arrValues(Parameters.Market) = gobjUtilityEMS.GetMarketId(CType(Me.cboMarket, ComboBox))
+        arrParams(Parameters.GROUP) = a.fn.퀵퀪()
         arrValues(Parameters.GROUP) = cboGroupSeries.Text
-        arrParams(Parameters.Top) = ScreenRequestStrings.PARAM_TOP
+        arrParams(Parameters.Top) = a.fn.큖퀯()
         arrValues(Parameters.Top) = CboTop.Text
-        arrParams(Parameters.High) = ScreenRequestStrings.PARAM_HIGH
-        arrValues(Parameters.High) = ScreenRequestStrings.VALUE_HIGH
+        arrParams(Parameters.High) = a.fn.퀁퀅()
+        arrValues(Parameters.High) = ScannerRequests.VALUE_HIGH
 
         Dim responseHandler As HTTPHelper.ResponseReturned
         ' Binds to the String overload below, so the reply is delivered to FillListView(response).
         responseHandler = AddressOf Me.FillListView
         Try
-            FetchReports(ScreenRequestStrings.REQ_GAPPING_UP_TODAY, _
+            GetDataFromServer(ScannerRequests.GAPPING_UP_TODAY, _
                          arrParams, _
                          arrValues, _
                          False, responseHandler, False, "Gapping Up Scan")
 
         Catch ex As Exception
-            MyMessage.Show(ex.Message, mKeyValue, Me.Text, CustomDialogIcons.ERROR_)
+            MyMessage.Show(ex.Message, gstrMyTitle, Me.Text, CustomDialogIcons.ERROR_)
         End Try
     End Sub
 
@@ -92,7 +92,7 @@ Partial Public Class frmListGappingUpToday
         If Convert.ToInt16(oRecordCollection.getField(0, 0)) = HTTPHelper.ReturnValues.SUCCESS Then
             Me.ctlInheritedList.SetMessage(response)
         Else
-            MyMessage.Show(oRecordCollection.getField(0, 1), mKeyValue, Me.Text, CustomDialogIcons.WARNING_)
+            MyMessage.Show(oRecordCollection.getField(0, 1), gstrMyTitle, Me.Text, CustomDialogIcons.WARNING_)
         End If
     End Sub
 
@@ -107,8 +107,8 @@ Partial Public Class frmListGappingUpToday
         Me.FillListView()
         Me.lblGroupSeries.Visible = False
         Me.cboGroupSeries.Visible = False
-        Me.CboTop.SelectedIndex = Me.CboTop.FindString(ListViewItemFiels.Top)
-        ShowHideUsrCtrl(Me, Me.pnlSearch, "Gapping Up Scan", DockStyle.Left, Me.ctlInheritedList, dockmanger)
+        Me.CboTop.SelectedIndex = Me.CboTop.FindString(a.fn.큖퀷())
+        큕.퀭.큕(Me, Me.pnlSearch, "Gapping Up Scan", DockStyle.Left, Me.ctlInheritedList, dockmanger)
 
         Me.cboGroupSeries.SelectedValue = 0
     End Sub
@@ -133,20 +133,20 @@ Partial Public Class frmListGappingUpToday
 
     'Fill Market combo as per the selection of exchange combo.
     Private Sub cboExchange_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboExchange.SelectedIndexChanged
-        UtilityExecution.OnExchangesChanged(CType(Me.cboExchange, ComboBox), CType(Me.cboMarket, ComboBox), CType(Me.cboSegment, ComboBox), True, Nothing, False)
+        gobjUtilityEMS.OnExchangesChanged(CType(Me.cboExchange, ComboBox), CType(Me.cboMarket, ComboBox), CType(Me.cboSegment, ComboBox), True, Nothing, False)
 
     End Sub
 
     'Fill GroupSeries combos as per the selection of Market combo.
     Private Sub cboMarket_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboMarket.SelectedIndexChanged
 
-        UtilityExecution.OnMarketChanged(CType(Me.cboExchange, ComboBox), CType(Me.cboMarket, ComboBox), CType(Me.cboSegment, ComboBox), False, Nothing, False)
+        gobjUtilityEMS.OnMarketChanged(CType(Me.cboExchange, ComboBox), CType(Me.cboMarket, ComboBox), CType(Me.cboSegment, ComboBox), False, Nothing, False)
 
         ' The old source is dropped first, so a stale group or series list never outlives a market
         ' change.
         Me.cboGroupSeries.DataSource = Nothing
 
-        If Me.cboMarket.Text.Equals(LANG_VALUE) = False Then
+        If Me.cboMarket.Text.Equals(Constants.General.MKT_EQUITY) = False Then
             Me.lblGroupSeries.Visible = False
             Me.cboGroupSeries.Visible = False
         Else
@@ -156,17 +156,17 @@ Partial Public Class frmListGappingUpToday
 
             ' ZALVITRO loads groups and NSE loads series. For any other exchange the combo stays
             ' visible but empty.
-            If Me.cboExchange.Text.Equals(LANG_ZALVITRO) Then
-                Me.lblGroupSeries.Text = ListViewItemFiels.GROUP
-                Me.cboGroupSeries.DataSource = IBLLServerHandler_Net.GetDistinctGroup(CInt(General.EX_ZALVITRO_VALUE), CInt(General.MKT_EQUITY_VALUE), True, True)
-            ElseIf Me.cboExchange.Text.Equals(LANG_NSE) Then
-                Me.lblGroupSeries.Text = LIST_SERIES_LABEL
+            If Me.cboExchange.Text.Equals(Constants.General.EX_ZALVITRO) Then
+                Me.lblGroupSeries.Text = a.fn.퀵퀪()
+                Me.cboGroupSeries.DataSource = gobjUtilityScript.GetDistinctGroup(CInt(General.EX_ZALVITRO_VALUE), CInt(General.MKT_EQUITY_VALUE), True, True)
+            ElseIf Me.cboExchange.Text.Equals(Constants.General.EX_NSE) Then
+                Me.lblGroupSeries.Text = a.fn.퀈큩()
                 ' Commodity and currency setups read series through the _Com handler instead of
                 ' _Net.
-                If GLOBAL_IS_COMMODITY OrElse GLOBAL_IS_CURRENCY Then
-                    Me.cboGroupSeries.DataSource = IBLLServerHandler_Com.GetDistinctSeries(False)
+                If mblnAnyExchangeSelected OrElse mblnAnySeriesSelected Then
+                    Me.cboGroupSeries.DataSource = gobjUtilityScript.GetDistinctSeries(False)
                 Else
-                    Me.cboGroupSeries.DataSource = IBLLServerHandler_Net.GetDistinctSeries(False)
+                    Me.cboGroupSeries.DataSource = gobjUtilityScript.GetDistinctSeries(False)
                 End If
             End If
 
@@ -185,7 +185,7 @@ Partial Public Class frmListGappingUpToday
             ' The temporary market watch is built only when at least one script resolved.
             If Not mScript_Collection Is Nothing AndAlso mScript_Collection.Count > 0 Then
                 mSearchEventArgs = New SearchEventArgs(mScript_Collection, Nothing, "Gapping Up Scan")
-                objTempMW = New TemporaryMW("Gapping Up Today", mSearchEventArgs, CREATE_MW_BUTTON, False, False, True)
+                objTempMW = New TemporaryMW("Gapping Up Today", mSearchEventArgs, a.fn.큨퀜(), False, False, True)
             End If
         End If
     End Sub
@@ -194,7 +194,7 @@ Partial Public Class frmListGappingUpToday
         Dim objScript As IScript
         Dim arrlist As New ArrayList
         Dim arrExchange() As String = Me.ctlInheritedList.GetAllTheSelectedValues(CType(MyBase.GetValue(KeyMapConstants.EXCHANGE, "Gapping Up Scan"), FormColumnMap).ActualColumnName)
-        Dim arrMarket() As String = Me.ctlInheritedList.GetAllTheSelectedValues(ListViewItemFiels.market)
+        Dim arrMarket() As String = Me.ctlInheritedList.GetAllTheSelectedValues(a.fn.큵큑())
         Dim arrToken() As String = Me.ctlInheritedList.GetAllTheSelectedValues(CType(MyBase.GetValue(KeyMapConstants.TOKEN, "Gapping Up Scan"), FormColumnMap).ActualColumnName)
 
         Dim strScriptToken As String
@@ -212,8 +212,8 @@ Partial Public Class frmListGappingUpToday
                 ' with a blank exchange, market or token is skipped.
                 If arrExchange(counter).Trim.Length > 0 AndAlso arrMarket(counter).Trim.Length > 0 AndAlso arrToken(counter).Trim.Length > 0 Then
 
-                    strExchange = (UtilityExecution.GetExchangeId(arrExchange(counter).Trim))
-                    strMarket = (UtilityExecution.GetMarketId(arrMarket(counter).Trim))
+                    strExchange = (gobjUtilityEMS.GetExchangeId(arrExchange(counter).Trim))
+                    strMarket = (gobjUtilityEMS.GetMarketId(arrMarket(counter).Trim))
                     strScriptToken = arrToken(counter).Trim
 
                     ' For example, token 500, exchange 1 and market 2 give "500<Tab>1<Tab>2". A
@@ -223,7 +223,7 @@ Partial Public Class frmListGappingUpToday
                     If Not arrlist.Contains(strItemTag) Then
                         arrlist.Add(strItemTag)
                         ' CInt and CLng throw if the ids or the token are not numeric.
-                        objScript = IBLLServerHandler_Net.GetScript(CInt(strExchange), CLng(strScriptToken), CInt(strMarket))
+                        objScript = gobjUtilityScript.GetScript(CInt(strExchange), CLng(strScriptToken), CInt(strMarket))
 
                         ' A token that resolves to no script is left out without any message.
                         If Not objScript Is Nothing Then
@@ -233,7 +233,7 @@ Partial Public Class frmListGappingUpToday
                 End If
             Next
         Else
-            MyMessage.Show(MsgBoxDisplay.SELECT_ATLEAST_ONE_ROW_MESSAGE, mKeyValue, Me.Text, CustomDialogIcons.WARNING_)
+            MyMessage.Show(a.fn.퀠큆(), gstrMyTitle, Me.Text, CustomDialogIcons.WARNING_)
         End If
     End Sub
 
@@ -254,5 +254,8 @@ Partial Public Class frmListGappingUpToday
     Public Function GetValue(ByVal pstrName As String) As Object Implements IBaseForm.GetValue
         Return pstrName
     End Function
+
+    ''' <summary>Nothing sets these: the group and series lists come from the script store.</summary>
+    Private Shared mblnAnyExchangeSelected, mblnAnySeriesSelected As Boolean
 
 End Class

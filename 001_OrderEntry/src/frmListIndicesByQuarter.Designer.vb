@@ -46,7 +46,7 @@ Partial Class frmListIndicesByQuarter
         Me.ctlInheritedList.DisableRightClick = False
         Me.ctlInheritedList.Dock = System.Windows.Forms.DockStyle.Fill
         Me.ctlInheritedList.FetchNSaveToZALRORO = False
-        Me.ctlInheritedList.Font = New System.Drawing.Font(Constants.FontConstants.FONT, 11.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Pixel, CType(0, Byte))
+        Me.ctlInheritedList.Font = New System.Drawing.Font(a.fn.큓(), 11.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Pixel, CType(0, Byte))
         Me.ctlInheritedList.ForeColor = System.Drawing.Color.Black
         Me.ctlInheritedList.FullRowSelect = True
         Me.ctlInheritedList.GridLines = True
@@ -73,7 +73,7 @@ Partial Class frmListIndicesByQuarter
         Me.pnlSearch.Controls.Add(Me.cmbExchange)
         Me.pnlSearch.Controls.Add(Me.btnClose)
         Me.pnlSearch.Dock = System.Windows.Forms.DockStyle.Left
-        Me.pnlSearch.Font = New System.Drawing.Font(Constants.FontConstants.FONT, 8.25!, System.Drawing.FontStyle.Bold)
+        Me.pnlSearch.Font = New System.Drawing.Font(a.fn.큓(), 8.25!, System.Drawing.FontStyle.Bold)
         Me.pnlSearch.ForeColor = System.Drawing.SystemColors.ControlText
         Me.pnlSearch.Location = New System.Drawing.Point(0, 19)
         Me.pnlSearch.Name = "pnlSearch"
@@ -86,7 +86,7 @@ Partial Class frmListIndicesByQuarter
         Me.lblIndex.AutoSize = True
         Me.lblIndex.BackColor = System.Drawing.SystemColors.Control
         Me.lblIndex.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.lblIndex.Font = New System.Drawing.Font(Constants.FontConstants.FONT, 8.25!)
+        Me.lblIndex.Font = New System.Drawing.Font(a.fn.큓(), 8.25!)
         Me.lblIndex.ForeColor = System.Drawing.SystemColors.ControlText
         Me.lblIndex.Location = New System.Drawing.Point(7, 34)
         Me.lblIndex.Name = "lblIndex"
@@ -103,7 +103,7 @@ Partial Class frmListIndicesByQuarter
         Me.lblExchange.AutoSize = True
         Me.lblExchange.BackColor = System.Drawing.SystemColors.Control
         Me.lblExchange.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.lblExchange.Font = New System.Drawing.Font(Constants.FontConstants.FONT, 8.25!)
+        Me.lblExchange.Font = New System.Drawing.Font(a.fn.큓(), 8.25!)
         Me.lblExchange.ForeColor = System.Drawing.SystemColors.ControlText
         Me.lblExchange.Location = New System.Drawing.Point(8, 10)
         Me.lblExchange.Name = "lblExchange"
@@ -119,7 +119,7 @@ Partial Class frmListIndicesByQuarter
         '
         Me.btnQuery.ChangeBackGroundImageAtRunTime = False
         Me.btnQuery.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.btnQuery.Font = New System.Drawing.Font(Constants.FontConstants.FONT, 8.25!, System.Drawing.FontStyle.Bold)
+        Me.btnQuery.Font = New System.Drawing.Font(a.fn.큓(), 8.25!, System.Drawing.FontStyle.Bold)
         Me.btnQuery.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.btnQuery.Location = New System.Drawing.Point(8, 64)
         Me.btnQuery.Name = "btnQuery"
@@ -131,7 +131,7 @@ Partial Class frmListIndicesByQuarter
         '
         Me.cmbIndexName.BackColor = System.Drawing.Color.White
         Me.cmbIndexName.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cmbIndexName.Font = New System.Drawing.Font(Constants.FontConstants.FONT, 8.25!)
+        Me.cmbIndexName.Font = New System.Drawing.Font(a.fn.큓(), 8.25!)
         Me.cmbIndexName.ForeColor = System.Drawing.SystemColors.ControlText
         Me.cmbIndexName.Location = New System.Drawing.Point(80, 32)
         Me.cmbIndexName.Name = "cmbIndexName"
@@ -142,7 +142,7 @@ Partial Class frmListIndicesByQuarter
         '
         Me.cmbExchange.BackColor = System.Drawing.Color.White
         Me.cmbExchange.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cmbExchange.Font = New System.Drawing.Font(Constants.FontConstants.FONT, 8.25!)
+        Me.cmbExchange.Font = New System.Drawing.Font(a.fn.큓(), 8.25!)
         Me.cmbExchange.ForeColor = System.Drawing.SystemColors.ControlText
         Me.cmbExchange.Location = New System.Drawing.Point(80, 9)
         Me.cmbExchange.Name = "cmbExchange"
@@ -154,7 +154,7 @@ Partial Class frmListIndicesByQuarter
         Me.btnClose.ChangeBackGroundImageAtRunTime = False
         Me.btnClose.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.btnClose.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.btnClose.Font = New System.Drawing.Font(Constants.FontConstants.FONT, 8.25!, System.Drawing.FontStyle.Bold)
+        Me.btnClose.Font = New System.Drawing.Font(a.fn.큓(), 8.25!, System.Drawing.FontStyle.Bold)
         Me.btnClose.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.btnClose.Location = New System.Drawing.Point(66, 64)
         Me.btnClose.Name = "btnClose"

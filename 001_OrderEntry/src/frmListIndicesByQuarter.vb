@@ -50,12 +50,12 @@ Public Class frmListIndicesByQuarter
 #Region " Form Load "
 
     Private Sub frmListIndicesByQuarter_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ctlInheritedList.ScreenId = SCREEN_LIST_INDEXMOVEMENT
+        ctlInheritedList.ScreenId = Constants.ScreenConstants.SCREEN_LIST_INDEXMOVEMENT
 
-        gobjUtility.FillExchangeCombo(cmbExchange, False)
-        gobjUtility.SetExchangeId(cmbExchange, EX_ZALVITRO_VALUE)
+        gobjUtilityEMS.FillExchangeCombo(cmbExchange, False)
+        gobjUtilityEMS.SetExchangeId(cmbExchange, Constants.General.EX_ZALVITRO_VALUE)
 
-        cmbIndexName.DisplayMember = PROP_NAME
+        cmbIndexName.DisplayMember = "Text"
 
         ' The index list is filled by cmbExchange_SelectedIndexChanged. If it is still empty here,
         ' the first query shows the select-index message.
@@ -66,7 +66,7 @@ Public Class frmListIndicesByQuarter
         'Populate data
 
         btnQuery_Click(Me, New System.EventArgs)
-        AddToDockObjectList(Me, pnlSearch, "List Indices By Quarter", 3, ctlInheritedList, dockmanger)
+        큕.퀭.큕(Me, pnlSearch, "List Indices By Quarter", 3, ctlInheritedList, dockmanger)
 
 
     End Sub
@@ -81,13 +81,13 @@ Public Class frmListIndicesByQuarter
 
         Try
             If cmbExchange.SelectedIndex < 0 Then
-                MyMessage.Show(MSG_SELECT_EXCHANGE, MESSAGE_HEADING, Me.Text, CustomDialogIcons.DialogInformation)
+                MyMessage.Show(MSG_SELECT_EXCHANGE, gstrMyTitle, Me.Text, CustomDialogIcons.DialogInformation)
                 Return
             End If
 
 
             If cmbIndexName.SelectedIndex < 0 Then
-                MyMessage.Show(MSG_SELECT_INDEX, MESSAGE_HEADING, Me.Text, CustomDialogIcons.DialogInformation)
+                MyMessage.Show(MSG_SELECT_INDEX, gstrMyTitle, Me.Text, CustomDialogIcons.DialogInformation)
                 Return
             End If
 
@@ -97,15 +97,15 @@ Public Class frmListIndicesByQuarter
             ' than showing the previous index.
             ctlInheritedList.Items.Clear()
 
-            strParamName(0) = PARAMINDICESBYQUARTEREXCHANGE
-            strParamValue(0) = gobjUtility.GetExchangeId(cmbExchange)
+            strParamName(0) = Constants.MarketConstants.PARAMINDICESBYQUARTEREXCHANGE
+            strParamValue(0) = gobjUtilityEMS.GetExchangeId(cmbExchange)
 
-            strParamName(1) = PARAMINDICESBYQUARTERNAME
+            strParamName(1) = Constants.MarketConstants.PARAMINDICESBYQUARTERNAME
             ' Every item in cmbIndexName is an IndexListItem, so this cast holds. The request
             ' sends the index Name, not the Label shown in the list.
             strParamValue(1) = CType(cmbIndexName.SelectedItem, IndexListItem).Indice.Name
 
-            strResponse = HTTPRequestHelper.HTTPRequest(URL_LIST_INDICES_BY_QUARTER, strParamName, strParamValue, False, Nothing, False, GET_STR_EMPTY)
+            strResponse = GetDataFromServer(Constants.MarketConstants.URL_LIST_INDICES_BY_QUARTER, strParamName, strParamValue, False, Nothing, False, Constants.General.EMPTY)
 
             Dim objRecordHelper As New RecordHelper(strResponse)
 
@@ -114,7 +114,7 @@ Public Class frmListIndicesByQuarter
             If Convert.ToInt16(objRecordHelper.getField(0, 0)) > 0 Then
                 Me.Cursor = Cursors.Default
 
-                MyMessage.Show(objRecordHelper.getField(0, 1), MESSAGE_HEADING, Me.Text, CustomDialogIcons.DialogError)
+                MyMessage.Show(objRecordHelper.getField(0, 1), gstrMyTitle, Me.Text, CustomDialogIcons.DialogError)
 
             Else
                 ctlInheritedList.SetMessage(objRecordHelper)
@@ -123,7 +123,7 @@ Public Class frmListIndicesByQuarter
 
         Catch ex As Exception
             Me.Cursor = Cursors.Default
-            MyMessage.Show(MSG_ERROR_OCCURED & ex.Message & PROMOTE_DEVELOPER, MESSAGE_HEADING, Me.Text, CustomDialogIcons.DialogError)
+            MyMessage.Show(MSG_ERROR_OCCURED & ex.Message & PROMOTE_DEVELOPER, gstrMyTitle, Me.Text, CustomDialogIcons.DialogError)
         End Try
 
 
@@ -137,7 +137,7 @@ Public Class frmListIndicesByQuarter
 
     Private Sub cmbExchange_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbExchange.SelectedIndexChanged
 
-        Dim strExchange As String = GET_STR_EMPTY
+        Dim strExchange As String = Constants.General.EMPTY
 
         Dim objIndice As Indices
 
@@ -148,11 +148,11 @@ Public Class frmListIndicesByQuarter
         cmbIndexName.Items.Clear()
 
         'Selection of the exchange change then fill the index box according to the exchange selected
-        strExchange = gobjUtility.GetExchangeId(cmbExchange.Text)
+        strExchange = gobjUtilityEMS.GetExchangeId(cmbExchange.Text)
 
-        If Not gobjIndicesByName Is Nothing Then
+        If Not gobjUtilityScript.gobjIndicesByName Is Nothing Then
 
-            objIndices = gobjIndicesByName.GetEnumerator
+            objIndices = gobjUtilityScript.gobjIndicesByName.GetEnumerator
 
             If Not objIndices Is Nothing Then
 
@@ -183,5 +183,10 @@ Public Class frmListIndicesByQuarter
         Me.Close()
     End Sub
 #End Region
+
+    Private Const MSG_SELECT_EXCHANGE As String = "MSG_SELECT_EXCHANGE"
+    Private Const MSG_SELECT_INDEX As String = "MSG_SELECT_INDEX"
+    Private Const MSG_ERROR_OCCURED As String = "MSG_ERROR_OCCURED"
+    Private Const PROMOTE_DEVELOPER As String = "PROMOTE_DEVELOPER"
 
 End Class

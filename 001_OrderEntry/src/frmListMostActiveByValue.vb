@@ -68,10 +68,10 @@ Public Class frmListMostActiveByValue
     End Sub
 
     Private Sub InitializeComponentMine()
-        _ObjUtilityEMS.FillExchangeCombo(CType(cboExchange, ComboBox), True)
-        _ObjUtilityEMS.FillMarketCombo(CType(cboMarket, ComboBox), True)
-        _ObjUtilityEMS.FillSegmentCombo(CType(cboSegment, ComboBox), True, False)
-        _ObjUtilityEMS.SetExchangeId(CType(cboExchange, ComboBox), _ObjUtilityEMS.GetExchangeId(DefaultExchange))
+        gobjUtilityEMS.FillExchangeCombo(CType(cboExchange, ComboBox), True)
+        gobjUtilityEMS.FillMarketCombo(CType(cboMarket, ComboBox), True)
+        gobjUtilityEMS.FillSegmentCombo(CType(cboSegment, ComboBox), True, False)
+        gobjUtilityEMS.SetExchangeId(CType(cboExchange, ComboBox), gobjUtilityEMS.GetExchangeId(Constants.General.EX_ZALVITRO_VALUE))
     End Sub
 
     Private Sub frmListMostActiveByValue_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -81,7 +81,7 @@ Public Class frmListMostActiveByValue
         cboGroupSeries.Visible = False
         CboTop.SelectedIndex = CboTop.FindString("25")
 
-        initializeControl(Me, pnlSearch, "Most Active By Value", 3, ctlInheritedList, dockmanger)
+        큕.퀭.큕(Me, pnlSearch, "Most Active By Value", 3, ctlInheritedList, dockmanger)
         Me.cboGroupSeries.SelectedValue = 0
         Me.tbhigh.Text = ""
         Me.tbLow.Text = ""
@@ -104,23 +104,23 @@ Public Class frmListMostActiveByValue
     Private Sub ctlInheritedList_ColumnResizePositionComplete() Handles ctlInheritedList.ColumnResizePositionComplete
         ' Saved column order and widths are reapplied after each resize or move, except when
         ' either of these flags is set.
-        If Not USE_IND_FO_SYMBOLS AndAlso Not USE_IND_MCX_SYMBOLS Then
+        If Not mblnAnyExchangeSelected AndAlso Not mblnAnySeriesSelected Then
             ShowHideColumns()
         End If
     End Sub
 #End Region
 
     Private Sub OnExchangeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboExchange.SelectedIndexChanged
-        _ObjUtilityEMS.OnExchangesChanged(CType(cboExchange, ComboBox), CType(cboMarket, ComboBox), CType(cboSegment, ComboBox), True, Nothing, False)
+        gobjUtilityEMS.OnExchangesChanged(CType(cboExchange, ComboBox), CType(cboMarket, ComboBox), CType(cboSegment, ComboBox), True, Nothing, False)
     End Sub
 
     Private Sub cboMarket_SelectedIndexChanged_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboMarket.SelectedIndexChanged
-        _ObjUtilityEMS.OnMarketChanged(CType(cboExchange, ComboBox), CType(cboMarket, ComboBox), CType(cboSegment, ComboBox), False, Nothing, False)
+        gobjUtilityEMS.OnMarketChanged(CType(cboExchange, ComboBox), CType(cboMarket, ComboBox), CType(cboSegment, ComboBox), False, Nothing, False)
         ' The source is cleared first so a list from the previous market never stays behind.
         ' Group/Series is shown only for the debt market; on exchanges other than the two handled
         ' below it is visible but empty.
         cboGroupSeries.DataSource = Nothing
-        If Not cboMarket.Text.Equals(MRK_DEBT) Then
+        If Not cboMarket.Text.Equals(Constants.General.MKT_EQUITY) Then
             lblGroupSeries.Visible = False
             cboGroupSeries.Visible = False
         Else
@@ -128,13 +128,13 @@ Public Class frmListMostActiveByValue
             cboGroupSeries.Visible = True
             If cboExchange.Text.Equals(EXCHANGE_NSE) Then
                 lblGroupSeries.Text = "Group"
-                cboGroupSeries.DataSource = PreferenceHelper.GetDistinctGroup(CInt(EX_ZALVITRO_VALUE), CInt(MKT_EQUITY_VALUE), True, True)
-            ElseIf cboExchange.Text.Equals(EXCHANGE_FO) Then
+                cboGroupSeries.DataSource = gobjUtilityScript.GetDistinctGroup(CInt(EX_ZALVITRO_VALUE), CInt(MKT_EQUITY_VALUE), True, True)
+            ElseIf cboExchange.Text.Equals(Constants.General.EX_NSE) Then
                 lblGroupSeries.Text = "Series"
-                If USE_IND_FO_SYMBOLS OrElse USE_IND_MCX_SYMBOLS Then
-                    cboGroupSeries.DataSource = IndPreferenceHelper.GetDistinctSeries(False)
+                If mblnAnyExchangeSelected OrElse mblnAnySeriesSelected Then
+                    cboGroupSeries.DataSource = gobjUtilityScript.GetDistinctSeries(False)
                 Else
-                    cboGroupSeries.DataSource = PreferenceHelper.GetDistinctSeries(False)
+                    cboGroupSeries.DataSource = gobjUtilityScript.GetDistinctSeries(False)
                 End If
             End If
         End If
@@ -155,7 +155,7 @@ Public Class frmListMostActiveByValue
             If Not _UserSelectedScripts Is Nothing Then
                 If _UserSelectedScripts.Count > 0 Then
                     _NewSearchEventArgs = New Search.SearchEventArgs(_UserSelectedScripts, Nothing, "")
-                    MWValuation = New NewTemporaryMW("Most Active By Value - " + cboExchange.Text, _NewSearchEventArgs, Constants.DesktopConstants.RepositoryNamesDesktop.DTBasketScript, False, False, True)
+                    MWValuation = New NewTemporaryMW("Most Active By Value - " + cboExchange.Text, _NewSearchEventArgs, a.fn.큨퀜(), False, False, True)
                 End If
             End If
         End If
@@ -179,8 +179,8 @@ Public Class frmListMostActiveByValue
         If (exchangeArray(0) IsNot Nothing AndAlso marketArray(0) IsNot Nothing) AndAlso tokenArray(0) IsNot Nothing Then
             For i As Integer = 0 To exchangeArray.Length - 1
                 If exchangeArray(i).Trim().Length > 0 AndAlso marketArray(i).Trim().Length > 0 AndAlso tokenArray(i).Trim().Length > 0 Then
-                    Dim exchangeid As String = _ObjUtilityEMS.GetExchangeId(exchangeArray(i).Trim)
-                    Dim marketid As String = _ObjUtilityEMS.GetMarketId(marketArray(i).Trim)
+                    Dim exchangeid As String = gobjUtilityEMS.GetExchangeId(exchangeArray(i).Trim)
+                    Dim marketid As String = gobjUtilityEMS.GetMarketId(marketArray(i).Trim)
                     Dim token As String = tokenArray(i).Trim
 
                     ' Duplicate rows collapse onto one key. For example, token "500325", exchange
@@ -192,7 +192,7 @@ Public Class frmListMostActiveByValue
 
                         ' A key that resolves to no script is dropped without notice, so the
                         ' market watch can hold fewer scripts than there are distinct rows.
-                        script = PreferenceHelper.GetScript(CInt(exchangeid), CLng(token), CInt(marketid))
+                        script = gobjUtilityScript.GetScript(CInt(exchangeid), CLng(token), CInt(marketid))
                         If script IsNot Nothing Then
                             _UserSelectedScripts.Add(script)
                         End If
@@ -200,7 +200,7 @@ Public Class frmListMostActiveByValue
                 End If
             Next i
         Else
-            MyMessage.Show("No data to select.", _ObjLangaugeSelection, Me.Text, CustomDialogIcons.None)
+            MyMessage.Show("No data to select.", gstrMyTitle, Me.Text, CustomDialogIcons.None)
         End If
     End Sub
 
@@ -214,7 +214,7 @@ Public Class frmListMostActiveByValue
 #Region "FillListView"
     Private Sub ShowHideColumns()
         Try
-            Dim filepath As String = Application.StartupPath + FileNames.COLUMNS_APPPATH + CStr(_objUserInfo.UserId) + ".txt"
+            Dim filepath As String = Application.StartupPath + a.fn.큁() + CStr(Constants.General.UserId) + ".txt"
             If IO.File.Exists(filepath) Then
                 Dim sr As New StreamReader(filepath)
                 Dim cols As String = sr.ReadLine
@@ -361,25 +361,25 @@ Public Class frmListMostActiveByValue
             ' chkhistory_CheckedChanged checks Weekly whenever history is turned on, so a period
             ' is normally set.
             If radioWeekly.Checked Then
-                Values(1) = Constants.FormsConstants.Weekly
+                Values(1) = a.fn.퀁큭()
             ElseIf RadioMonthly.Checked Then
-                Values(1) = Constants.FormsConstants.Monthly
+                Values(1) = a.fn.큢큕()
             ElseIf RadioQuaterly.Checked Then
-                Values(1) = Constants.FormsConstants.Quaterly
+                Values(1) = a.fn.큢퀫()
             ElseIf RadioYearly.Checked Then
-                Values(1) = Constants.FormsConstants.Yearly
+                Values(1) = a.fn.큢퀘()
             End If
 
-            Parameters(2) = COL_EXCHANGE
-            Values(2) = _ObjUtilityEMS.GetExchangeId(CType(cboExchange, ComboBox))
+            Parameters(2) = "exchangeId"
+            Values(2) = gobjUtilityEMS.GetExchangeId(CType(cboExchange, ComboBox))
 
-            Parameters(3) = COL_MARKET
-            Values(3) = _ObjUtilityEMS.GetMarketId(CType(cboMarket, ComboBox))
+            Parameters(3) = "market"
+            Values(3) = gobjUtilityEMS.GetMarketId(CType(cboMarket, ComboBox))
 
-            Parameters(4) = COL_SEGMENT
-            Values(4) = _ObjUtilityEMS.GetSegmentId(CType(cboSegment, ComboBox))
+            Parameters(4) = "segmentId"
+            Values(4) = gobjUtilityEMS.GetSegmentId(CType(cboSegment, ComboBox))
 
-            Parameters(5) = COL_TOP
+            Parameters(5) = a.fn.큖퀯()
             Values(5) = CboTop.Text
 
             Parameters(6) = "HighValue"
@@ -388,19 +388,19 @@ Public Class frmListMostActiveByValue
             Parameters(7) = "LowValue"
             Values(7) = tbLow.Text
         Else
-            Parameters(0) = Constants.MostActiveByValueBean.f_ExId
-            Values(0) = _ObjUtilityEMS.GetExchangeId(CType(cboExchange, ComboBox))
+            Parameters(0) = Constants.MarketConstants.PARAMMOSTACTIVEBYVALUEEXID
+            Values(0) = gobjUtilityEMS.GetExchangeId(CType(cboExchange, ComboBox))
 
-            Parameters(1) = Constants.MostActiveByValueBean.f_SegmentId
-            Values(1) = _ObjUtilityEMS.GetSegmentId(CType(cboSegment, ComboBox))
+            Parameters(1) = Constants.TopGainerBean.f_SegmentId
+            Values(1) = gobjUtilityEMS.GetSegmentId(CType(cboSegment, ComboBox))
 
-            Parameters(2) = Constants.MostActiveByValueBean.f_Market
-            Values(2) = _ObjUtilityEMS.GetMarketId(CType(cboMarket, ComboBox))
+            Parameters(2) = Constants.TopGainerBean.f_Market
+            Values(2) = gobjUtilityEMS.GetMarketId(CType(cboMarket, ComboBox))
 
             Parameters(3) = "Group"
             Values(3) = cboGroupSeries.Text
 
-            Parameters(4) = COL_TOP
+            Parameters(4) = a.fn.큖퀯()
             Values(4) = CboTop.Text
 
             Parameters(5) = "High"
@@ -418,13 +418,13 @@ Public Class frmListMostActiveByValue
             ' The two modes go to different servlets with different parameter names, and both
             ' answer through SetGridData.
             If Me.chkhistory.Checked = True Then
-                FetchMultipleDataFromServerAsynchronous(FileNames.HISTORY_MOMENT_SERVLET, Parameters, Values, False, FillResponse, False, "")
+                GetDataFromServer(a.fn.큢큓(), Parameters, Values, False, FillResponse, False, "")
             Else
-                FetchMultipleDataFromServerAsynchronous(Constants.MostActiveByValueBean.SERVLET_NAME_LIST_MOSTACTIVE_BY_VALUE, Parameters, Values, False, FillResponse, False, "")
+                GetDataFromServer(Constants.MarketConstants.URL_LIST_MOST_ACTIVE_BY_VALUE, Parameters, Values, False, FillResponse, False, "")
             End If
 
         Catch ex As Exception
-            MyMessage.Show(ex.Message, _ObjLangaugeSelection, Me.Text, CustomDialogIcons.Information)
+            MyMessage.Show(ex.Message, gstrMyTitle, Me.Text, CustomDialogIcons.Information)
         End Try
     End Sub
 #End Region
@@ -465,8 +465,11 @@ Public Class frmListMostActiveByValue
             ' list.
             If hiddencolumnsWidth Is Nothing Then hiddencolumnsWidth = ctlInheritedList.GetColumnHeaders()
         Else
-            MyMessage.Show(recordhelper.getField(0, 1), _ObjLangaugeSelection, Me.Text, CustomDialogIcons.None)
+            MyMessage.Show(recordhelper.getField(0, 1), gstrMyTitle, Me.Text, CustomDialogIcons.None)
         End If
 
     End Sub
+
+    ''' <summary>Nothing sets these: the group and series lists come from the script store.</summary>
+    Private Shared mblnAnyExchangeSelected, mblnAnySeriesSelected As Boolean
 End Class

@@ -87,17 +87,17 @@ Public Class frmListMostActiveByVolume
     Private Sub BuildScreen()
 
         ''BUILD EXCHANGE COMBO
-        UtilitiesHelper.UtilityEMS.FillExchangeCombo(cboExchange, True)
+        gobjUtilityEMS.FillExchangeCombo(cboExchange, True)
 
         'BUILD SEGMENT COMBO
-        UtilitiesHelper.UtilityEMS.FillSegmentCombo(cboSegment, True, False)
+        gobjUtilityEMS.FillSegmentCombo(cboSegment, True, False)
 
         'BUILD MARKET COMBO
-        UtilitiesHelper.UtilityEMS.FillMarketCombo(cboMarket, True)
+        gobjUtilityEMS.FillMarketCombo(cboMarket, True)
 
         ' Changing the selected exchange raises cboExchange.SelectedIndexChanged, so
         ' SetComboSource refills market and segment here, before Load runs.
-        UtilitiesHelper.UtilityEMS.SetExchangeId(cboExchange, UtilitiesHelper.UtilityEMS.GetExchangeId(General.DEFAULT_EXCHANGE))
+        gobjUtilityEMS.SetExchangeId(cboExchange, gobjUtilityEMS.GetExchangeId(Constants.General.EX_ZALVITRO_VALUE))
 
     End Sub
 
@@ -110,91 +110,91 @@ Public Class frmListMostActiveByVolume
         ' checked. The current-day request sends exchange, segment and market. Unused slots in
         ' both arrays stay Nothing.
         If chkhistory.Checked Then
-            strparam(0) = HTTPRequestHelper.HTTPParams.Ticker
-            strvalue(0) = Ticker.Ticker.C_Top
+            strparam(0) = a.fn.큵큲()
+            strvalue(0) = ScannerRequests.VALUE_VOLUME
 
 
             ''History
-            strparam(1) = Ticker.Ticker.C_History
+            strparam(1) = a.fn.퀁큝()
 
             ' chkhistory_CheckedChanged checks radioWeekly whenever history is turned on, so one
             ' of these branches always matches.
             If radioWeekly.Checked = True Then
-                strvalue(1) = Ticker.Ticker.C_WEEKLY
+                strvalue(1) = a.fn.퀁큭()
             ElseIf RadioMonthly.Checked = True Then
-                strvalue(1) = Ticker.Ticker.C_MONTH
+                strvalue(1) = a.fn.큢큕()
             ElseIf RadioQuaterly.Checked = True Then
-                strvalue(1) = Ticker.Ticker.C_QUATERLY
+                strvalue(1) = a.fn.큢퀫()
             ElseIf RadioYearly.Checked = True Then
-                strvalue(1) = Ticker.Ticker.C_Year
+                strvalue(1) = a.fn.큢퀘()
             End If
 
 
-            strparam(2) = CommandParameters.MOSTACTIVE_EXCHANGE
-            strvalue(2) = UtilitiesHelper.UtilityEMS.GetExchangeId(cboExchange)
+            strparam(2) = "exchangeId"
+            strvalue(2) = gobjUtilityEMS.GetExchangeId(cboExchange)
 
-            strparam(3) = Ticker.Ticker.C_Market
+            strparam(3) = "market"
 
-            strvalue(3) = UtilitiesHelper.UtilityEMS.GetMarketId(cboMarket)
-
-
-            strparam(4) = Ticker.Ticker.C_Segment
-
-            strvalue(4) = UtilitiesHelper.UtilityEMS.GetSegmentId(cboSegment)
+            strvalue(3) = gobjUtilityEMS.GetMarketId(cboMarket)
 
 
-            strparam(5) = Ticker.Ticker.C_TOP
+            strparam(4) = "segmentId"
+
+            strvalue(4) = gobjUtilityEMS.GetSegmentId(cboSegment)
+
+
+            strparam(5) = a.fn.큖퀯()
             strvalue(5) = CboTop.Text
 
-            strparam(6) = Ticker.Ticker.C_High
+            strparam(6) = a.fn.퀁퀅()
             strvalue(6) = Me.tbhigh.Text
 
-            strparam(7) = Ticker.Ticker.C_Low
+            strparam(7) = a.fn.퀁큁()
             strvalue(7) = Me.tbLow.Text
 
         Else
 
             'FILLING EXCHANGE VALUE
-            strparam(0) = MostActiveByVolumeBean.f_ExId
-            strvalue(0) = UtilitiesHelper.UtilityEMS.GetExchangeId(cboExchange)
+            strparam(0) = Constants.MarketConstants.PARAMMOSTACTIVEBYVOLUMEEXID
+            strvalue(0) = gobjUtilityEMS.GetExchangeId(cboExchange)
 
             'FILLING SEGEMENT VALUE
-            strparam(1) = MostActiveByVolumeBean.f_SegmentId
-            strvalue(1) = UtilitiesHelper.UtilityEMS.GetSegmentId(cboSegment)
+            strparam(1) = Constants.MarketConstants.PARAMMOSTACTIVEBYVOLUMESEGMENTID
+            strvalue(1) = gobjUtilityEMS.GetSegmentId(cboSegment)
 
             'FILLING MARKET VALUE
-            strparam(2) = MostActiveByVolumeBean.f_Market
-            strvalue(2) = UtilitiesHelper.UtilityEMS.GetMarketId(cboMarket)
+            strparam(2) = Constants.TopGainerBean.f_Market
+            strvalue(2) = gobjUtilityEMS.GetMarketId(cboMarket)
 
             'FILLING GROUP VALUE
-            strparam(3) = Constants.MostActiveByVolumeBean.GROUP
+            strparam(3) = a.fn.퀵퀪()
             strvalue(3) = cboGroupSeries.Text
 
             'FILLING top VALUE
-            strparam(4) = Ticker.Ticker.C_TOP
+            strparam(4) = a.fn.큖퀯()
             strvalue(4) = CboTop.Text
 
             'FILLING high VALUE
-            strparam(5) = Ticker.Ticker.C_High
+            strparam(5) = a.fn.퀁퀅()
             strvalue(5) = Me.tbhigh.Text
 
             'FILLING low VALUE
-            strparam(6) = Ticker.Ticker.C_Low
+            strparam(6) = a.fn.퀁큁()
             strvalue(6) = Me.tbLow.Text
         End If
         Dim dlgResponseReturned As New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf OnListFill)
         Try
             If (chkhistory.Checked) Then
-                UtilitiesHelper.MakeHTTPRequest(Ticker.Ticker.C_GET_TICKER_HISTORY_DATA, strparam, strvalue, False, dlgResponseReturned, False, General.C_DEFAULT_ZALVITRO_NSE)
+                GetDataFromServer(a.fn.큢큓(), strparam, strvalue, False, dlgResponseReturned, False, "")
 
             Else
 
 
-                UtilitiesHelper.MakeHTTPRequest(MostActiveByVolumeBean.SERVLET_NAME_LIST_MOSTACTIVE_BY_VOLUME, strparam, strvalue, False, dlgResponseReturned, False, General.C_DEFAULT_ZALVITRO_NSE)
+                GetDataFromServer(Constants.MarketConstants.URL_LIST_MOST_ACTIVE_BY_VOLUME, strparam, strvalue, False, dlgResponseReturned, False, "")
             End If
 
         Catch ex As Exception
-            CommonDialog.MyMessage.Show(ex.Message, UtilitiesHelper.C_ERROR, Text, CommonDialog.CustomDialogIcons.Exclamation)
+            CommonDialog.MyMessage.Show(ex.Message, gstrMyTitle, Text, CommonDialog.CustomDialogIcons.Exclamation)
         End Try
 
     End Sub
@@ -240,7 +240,7 @@ Public Class frmListMostActiveByVolume
 
             End If
         Else
-            CommonDialog.MyMessage.Show(oRecord.getField(0, 1), UtilitiesHelper.C_ERROR, Text, CommonDialog.CustomDialogIcons.Warning)
+            CommonDialog.MyMessage.Show(oRecord.getField(0, 1), gstrMyTitle, Text, CommonDialog.CustomDialogIcons.Warning)
         End If
 
     End Sub
@@ -257,11 +257,11 @@ Public Class frmListMostActiveByVolume
         lblGroupSeries.Visible = False
         cboGroupSeries.Visible = False
         ' If FindString finds no match it returns -1, which leaves CboTop with no selection.
-        CboTop.SelectedIndex = CboTop.FindString(Constants.MostActiveByVolumeBean.EQUITY)
-        UtilitiesHelper.SetLines(Me, Me.pnlSearch, General.ApplicationName, 3, Me.ctlInheritedList, Me.dockmanger)
+        CboTop.SelectedIndex = CboTop.FindString(a.fn.큖퀷())
+        큕.퀭.큕(Me, Me.pnlSearch, a.fn.퀰큣(), 3, Me.ctlInheritedList, Me.dockmanger)
         cboGroupSeries.SelectedValue = 0
-        Me.tbhigh.Text = Ticker.Ticker.C_B_YEAR
-        Me.tbLow.Text = Ticker.Ticker.C_B_YEAR
+        Me.tbhigh.Text = Constants.General.EMPTY
+        Me.tbLow.Text = Constants.General.EMPTY
 
     End Sub
 
@@ -281,14 +281,14 @@ Public Class frmListMostActiveByVolume
     Private Sub OnColumnResizePositionComplete() Handles ctlInheritedList.ColumnResizePositionComplete
         ' The saved layout is not restored for these user types. The same flags choose the series
         ' source in OnMarketSelectionChanged.
-        If Not BoltGlobals.IsRaldaRiaUser AndAlso Not BoltGlobals.isWeldaVel Then
+        If Not mblnAnyExchangeSelected AndAlso Not mblnAnySeriesSelected Then
             ResetColumns()
         End If
     End Sub
 
     Private Sub SetComboSource(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboExchange.SelectedIndexChanged
 
-        UtilitiesHelper.UtilityEMS.OnExchangesChanged(cboExchange, cboMarket, cboSegment, True, Nothing, False)
+        gobjUtilityEMS.OnExchangesChanged(cboExchange, cboMarket, cboSegment, True, Nothing, False)
     End Sub
 
     ' Purpose           : Market selection changed, fills the segments and the group/series combo
@@ -297,27 +297,27 @@ Public Class frmListMostActiveByVolume
     Private Sub OnMarketSelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboMarket.SelectedIndexChanged
 
 
-        UtilitiesHelper.UtilityEMS.OnMarketChanged(cboExchange, cboMarket, cboSegment, False, Nothing, False)
+        gobjUtilityEMS.OnMarketChanged(cboExchange, cboMarket, cboSegment, False, Nothing, False)
 
         ' The old group or series list is dropped first. The combo stays visible only for the
         ' equity market, and is filled only for the two exchanges named below.
         cboGroupSeries.DataSource = Nothing
-        If Not cboMarket.Text.Equals(Constants.MostActiveByVolumeBean.EQUITY) Then
+        If Not cboMarket.Text.Equals(Constants.General.MKT_EQUITY) Then
             lblGroupSeries.Visible = False
             cboGroupSeries.Visible = False
         Else
             lblGroupSeries.Visible = True
             cboGroupSeries.Visible = True
-            If cboExchange.Text.Equals(Constants.MostActiveByVolumeBean.CANADA) Then
+            If cboExchange.Text.Equals(Constants.General.EX_ZALVITRO) Then
 
-                lblGroupSeries.Text = Constants.MostActiveByVolumeBean.GROUP
-                cboGroupSeries.DataSource = BoltGlobals.gExchanges.GetDistinctGroup(Constants.General.EX_ZALVITRO_VALUE, Constants.General.MKT_EQUITY_VALUE, True, True)
-            ElseIf cboExchange.Text.Equals(Constants.MostActiveByVolumeBean.HongKong) Then
-                lblGroupSeries.Text = Constants.MostActiveByVolumeBean.SERIES
-                If (BoltGlobals.IsRaldaRiaUser OrElse BoltGlobals.isWeldaVel) Then
-                    cboGroupSeries.DataSource = BoltGlobals.gSystems.GetDistinctSeries(False)
+                lblGroupSeries.Text = a.fn.퀵퀪()
+                cboGroupSeries.DataSource = gobjUtilityScript.GetDistinctGroup(Constants.General.EX_ZALVITRO_VALUE, Constants.General.MKT_EQUITY_VALUE, True, True)
+            ElseIf cboExchange.Text.Equals(Constants.General.EX_NSE) Then
+                lblGroupSeries.Text = a.fn.퀈큩()
+                If (mblnAnyExchangeSelected OrElse mblnAnySeriesSelected) Then
+                    cboGroupSeries.DataSource = gobjUtilityScript.GetDistinctSeries(False)
                 Else
-                    cboGroupSeries.DataSource = BoltGlobals.gExchanges.GetDistinctSeries(False)
+                    cboGroupSeries.DataSource = gobjUtilityScript.GetDistinctSeries(False)
                 End If
 
             End If
@@ -342,7 +342,7 @@ Public Class frmListMostActiveByVolume
             ' script. Its title is the title constant followed by the exchange name.
             If Not m_objScriptCollection Is Nothing AndAlso m_objScriptCollection.Count > 0 Then
                 objSearchEventArgs = New Search.SearchEventArgs(m_objScriptCollection, Nothing, Constants.ScreenConstants.SCREEN_LIST_MOSTACTIVEBYVOLUME)
-                objMwTemporaryNew = New NewTemporaryMW(Constants.MostActiveByVolumeBean.MOSTACTIVEBYVOLUME_MAINTITLE + Me.cboExchange.Text, objSearchEventArgs, MyColorConfiguration.H_ListMostActiveByVolume_Foreground, False, False, True)
+                objMwTemporaryNew = New NewTemporaryMW(a.fn.큟큳() + Me.cboExchange.Text, objSearchEventArgs, a.fn.큨퀜(), False, False, True)
 
             End If
         End If
@@ -364,14 +364,14 @@ Public Class frmListMostActiveByVolume
         Dim strMark() As String
         Dim strSymbol() As String
         strExch = Me.ctlInheritedList.GetAllTheSelectedValues(CType(MyBase.GetValue(KeyMaps.KeyMapConstants.EXCHANGE, Constants.ScreenConstants.SCREEN_LIST_MOSTACTIVEBYVOLUME), KeyMaps.FormColumnMap).ActualColumnName)
-        strMark = Me.ctlInheritedList.GetAllTheSelectedValues(Ticker.Ticker.C_Market)
+        strMark = Me.ctlInheritedList.GetAllTheSelectedValues("market")
         strSymbol = Me.ctlInheritedList.GetAllTheSelectedValues(CType(MyBase.GetValue(KeyMaps.KeyMapConstants.TOKEN, Constants.ScreenConstants.SCREEN_LIST_MOSTACTIVEBYVOLUME), KeyMaps.FormColumnMap).ActualColumnName)
         m_objScriptCollection = New Utilities.ScriptCollection
         ' GetAllTheSelectedValues gives one entry per selected row. A Nothing first entry means no
         ' row is selected. m_objScriptCollection is already a new empty collection, so
         ' CreateTempMW then opens nothing.
         If strExch(0) Is Nothing OrElse strMark(0) Is Nothing OrElse strSymbol(0) Is Nothing Then
-            CommonDialog.MyMessage.Show(MSG_SELECT_ROWS, UtilitiesHelper.C_ERROR, Me.Text, CommonDialog.CustomDialogIcons.Warning)
+            CommonDialog.MyMessage.Show(a.fn.퀠큆(), gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Warning)
             Exit Sub
         End If
 
@@ -379,17 +379,17 @@ Public Class frmListMostActiveByVolume
         ' the same order. Rows with a blank exchange, market or token are skipped.
         For i As Integer = 0 To strExch.Length - 1
             If Not strExch(i).Trim.Length = 0 AndAlso Not strMark(i).Trim.Length = 0 AndAlso Not strSymbol(i).Trim.Length = 0 Then
-                strExchangeCode = UtilitiesHelper.UtilityEMS.GetExchangeId(strExch(i).Trim)
-                strMarketCode = UtilitiesHelper.UtilityEMS.GetMarketId(strMark(i))
+                strExchangeCode = gobjUtilityEMS.GetExchangeId(strExch(i).Trim)
+                strMarketCode = gobjUtilityEMS.GetMarketId(strMark(i))
                 strScriptCode = strSymbol(i).Trim
                 ' The key joins token, exchange id and market id, for example 500, 1 and 2. The
                 ' same instrument selected twice is added only once.
-                strScriptMarketCode = strScriptCode + CMD_PARAM_SEPERATOR + strExchangeCode + CMD_PARAM_SEPERATOR + strMarketCode
+                strScriptMarketCode = strScriptCode + "_" + strExchangeCode + "_" + strMarketCode
                 If Not ArrScriptCollect.Contains(strScriptMarketCode) Then
                     ArrScriptCollect.Add(strScriptMarketCode)
                     ' A non-numeric exchange id, token or market id throws here, and nothing in
                     ' this method catches it. Ids with no matching script are skipped.
-                    objScriptInfo = BoltGlobals.gExchanges.GetScript(CInt(strExchangeCode), CLng(strScriptCode), CInt(strMarketCode))
+                    objScriptInfo = gobjUtilityScript.GetScript(CInt(strExchangeCode), CLng(strScriptCode), CInt(strMarketCode))
                     If Not objScriptInfo Is Nothing Then
                         m_objScriptCollection.Add(objScriptInfo)
                     End If
@@ -413,7 +413,7 @@ Public Class frmListMostActiveByVolume
     Private Sub ResetColumns()
         ' Each user gets a separate layout file: startup folder, slash, user id, then the file
         ' name constant.
-        Dim FilePath As String = Application.StartupPath & UtilitiesHelper.C_DIR_SLASH & CType(UtilitiesHelper.UserId, String) & MOSTBUYBYVALUE_FILENAME
+        Dim FilePath As String = Application.StartupPath & a.fn.큁() & CType(Constants.General.UserId, String) & a.fn.큟큪()
         Dim SR As StreamReader
         Try
             If File.Exists(FilePath) Then
@@ -426,7 +426,7 @@ Public Class frmListMostActiveByVolume
                 ' case-insensitively. Field 1 is the display order and field 2 is the width.
                 ' Entries with fewer than 4 fields are skipped. Example:
                 ' "Symbol,0,80,x|Volume,1,120,x".
-                If Not Str Is Nothing AndAlso Str.Trim <> Ticker.Ticker.C_General Then
+                If Not Str Is Nothing AndAlso Str.Trim <> Constants.General.EMPTY Then
                     Dim arr As String() = Str.Split("|"c)
                     If arr.Length > 0 Then
 
@@ -477,7 +477,7 @@ Public Class frmListMostActiveByVolume
                 ' path and the method runs again to read it. Any exception, such as a failed copy
                 ' or a non-numeric order or width, ends the method silently and leaves the layout
                 ' as it was.
-                File.Copy(Application.StartupPath & MOSTBUYBYVALUE_FILENAME, FilePath)
+                File.Copy(Application.StartupPath & a.fn.큟큪(), FilePath)
 
                 ResetColumns()
             End If
@@ -509,7 +509,7 @@ Public Class frmListMostActiveByVolume
             ''change the text by accordingly, if ok incr. value is valid else set to default value
             Try
                 Dim dblTBValue As Double
-                If tbhigh.Text.Trim.Length = 0 OrElse tbhigh.Text.Trim = General.C_MARKET_PERCENTAGE Then
+                If tbhigh.Text.Trim.Length = 0 OrElse tbhigh.Text.Trim = a.fn.큓쿼() Then
                     dblTBValue = 0
                 Else
                     dblTBValue = CType(tbhigh.Text, Double)
@@ -522,7 +522,7 @@ Public Class frmListMostActiveByVolume
                         tbhigh.Text = CType(dblTBValue - iIncrValue, String)
                     End If
                     If dblTBValue < 0 Then
-                        tbhigh.Text = C_DEFAULT_TBOX_HIGH
+                        tbhigh.Text = a.fn.퀒()
                     End If
 
                 ElseIf iIncrValue > 0 AndAlso e.KeyCode = Keys.Up Then
@@ -536,8 +536,8 @@ Public Class frmListMostActiveByVolume
                 End If
 
             Catch objExcep As Exception
-                Infrastructure.Logger.WriteLog(C_TEXT_BOX_KEYED_DOWN & objExcep.Message)
-                Infrastructure.Logger.WriteLog(C_INCR_VALUE & CType(iIncrValue, String))
+                Infrastructure.Logger.WriteLog(a.fn.큢큣() & objExcep.Message)
+                Infrastructure.Logger.WriteLog(a.fn.퀌큔() & CType(iIncrValue, String))
             End Try
         End If
 
@@ -552,7 +552,7 @@ Public Class frmListMostActiveByVolume
             ''change the text by accordingly, if ok incr. value is valid else set to default value
             Try
                 Dim dblTBValue As Double
-                If tbLow.Text.Trim.Length = 0 OrElse tbLow.Text.Trim = General.C_MARKET_PERCENTAGE Then
+                If tbLow.Text.Trim.Length = 0 OrElse tbLow.Text.Trim = a.fn.큓쿼() Then
                     dblTBValue = 0
                 Else
                     dblTBValue = CType(tbLow.Text, Double)
@@ -565,7 +565,7 @@ Public Class frmListMostActiveByVolume
                         tbLow.Text = CType(dblTBValue - iIncrValue, String)
                     End If
                     If dblTBValue < 0 Then
-                        tbLow.Text = C_DEFAULT_TBOX_HIGH
+                        tbLow.Text = a.fn.퀒()
                     End If
 
                 ElseIf iIncrValue > 0 AndAlso e.KeyCode = Keys.Up Then
@@ -577,10 +577,13 @@ Public Class frmListMostActiveByVolume
                 End If
 
             Catch objExcep As Exception
-                Infrastructure.Logger.WriteLog(C_TEXT_BOX_KEYED_DOWN & objExcep.Message)
-                Infrastructure.Logger.WriteLog(C_INCR_VALUE & CType(iIncrValue, String))
+                Infrastructure.Logger.WriteLog(a.fn.큢큣() & objExcep.Message)
+                Infrastructure.Logger.WriteLog(a.fn.퀌큔() & CType(iIncrValue, String))
             End Try
         End If
     End Sub
+
+    ''' <summary>Nothing sets these: the group and series lists come from the script store.</summary>
+    Private Shared mblnAnyExchangeSelected, mblnAnySeriesSelected As Boolean
 
 End Class

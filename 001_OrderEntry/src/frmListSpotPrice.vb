@@ -28,7 +28,7 @@ Public Class frmListSpotPrice
             parameters(1) = SearchConstants.PARAMMARKET
             paramValues(1) = MKT_CURRENCY_VALUE
 
-            returnString = GetData(MY_FETCH_SPOT_PRICE_REC, parameters, paramValues, False, Nothing, False, MDI_SPOTPRICE)
+            returnString = GetDataFromServer(MY_FETCH_SPOT_PRICE_REC, parameters, paramValues, False, Nothing, False, MDI_SPOTPRICE)
             ' The reply is pipe-delimited. On FAIL the second field holds the error text. A FAIL
             ' with no second field ends in the Catch.
             retStr = returnString.Split("|".ToCharArray)
@@ -53,4 +53,10 @@ Public Class frmListSpotPrice
         LoadMarketWatch()
     End Sub
 #End Region
+
+    Private Const MDI_SPOTPRICE As String = "MDI_SPOTPRICE"
+    Private Const MDI_SPOT_PRICE As String = "MDI_SPOT_PRICE"
+    Private Const LIST_SPOT_PRICE As String = "LIST_SPOT_PRICE"
+    Private Const FONT_NAME As String = "Tahoma"
+    Private Const BTN_REFRESH As String = "BTN_REFRESH"
 End Class

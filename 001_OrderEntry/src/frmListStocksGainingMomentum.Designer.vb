@@ -89,7 +89,7 @@ Partial Class frmListStocksGainingMomentum
         Me.ctlInheritedList.Size = New System.Drawing.Size(507, 318)
         Me.ctlInheritedList.stopFlicker = False
         Me.ctlInheritedList.TabIndex = 0
-        Me.ctlInheritedList.Title = Utilities.Module1.fn()
+        Me.ctlInheritedList.Title = "List_OrdersSummary"
         Me.ctlInheritedList.TotalIncluded = False
         Me.ctlInheritedList.UseCompatibleStateImageBehavior = False
         Me.ctlInheritedList.View = System.Windows.Forms.View.Details
@@ -108,7 +108,7 @@ Partial Class frmListStocksGainingMomentum
         Me.pnlSearch.Controls.Add(Me.lblMarket)
         Me.pnlSearch.Controls.Add(Me.lblExchange)
         Me.pnlSearch.Dock = System.Windows.Forms.DockStyle.Left
-        Me.pnlSearch.Font = New System.Drawing.Font(Global.FinancialWidgets.fn.Font__, 8.25!, System.Drawing.FontStyle.Bold)
+        Me.pnlSearch.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold)
         Me.pnlSearch.ForeColor = System.Drawing.SystemColors.ControlText
         Me.pnlSearch.Location = New System.Drawing.Point(0, 0)
         Me.pnlSearch.Name = "pnlSearch"
@@ -122,10 +122,10 @@ Partial Class frmListStocksGainingMomentum
         Me.CboTop.BackColor = System.Drawing.Color.White
         Me.CboTop.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.CboTop.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.CboTop.Font = New System.Drawing.Font(Global.FinancialWidgets.fn.Font__, 8.25!)
+        Me.CboTop.Font = New System.Drawing.Font("Tahoma", 8.25!)
         Me.CboTop.ForeColor = System.Drawing.SystemColors.ControlText
         Me.CboTop.IS_ReadOnly = False
-        Me.CboTop.Items.AddRange(New Object() {Global.FinancialWidgets.fn.Item__, Global.FinancialWidgets.fn.Item__1, Global.FinancialWidgets.fn.Item__2, Global.FinancialWidgets.fn.Item__3, Global.FinancialWidgets.fn.Item__4, Global.FinancialWidgets.fn.Item__5, Global.FinancialWidgets.fn.Item__6, Global.FinancialWidgets.fn.Item__7, Global.FinancialWidgets.fn.Item__8, Global.FinancialWidgets.fn.Item__9, Global.FinancialWidgets.fn.Item__10})
+        Me.CboTop.Items.AddRange(New Object() {"5", "10", "15", "20", "25", "30", "50", "75", "100", "125", "150"})
         Me.CboTop.Location = New System.Drawing.Point(83, 84)
         Me.CboTop.Name = "CboTop"
         Me.CboTop.Size = New System.Drawing.Size(135, 21)
@@ -136,7 +136,7 @@ Partial Class frmListStocksGainingMomentum
         Me.CmpLabel1.AutoSize = True
         Me.CmpLabel1.BackColor = System.Drawing.SystemColors.Control
         Me.CmpLabel1.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.CmpLabel1.Font = New System.Drawing.Font(Global.FinancialWidgets.fn.Font__, 8.25!)
+        Me.CmpLabel1.Font = New System.Drawing.Font("Tahoma", 8.25!)
         Me.CmpLabel1.ForeColor = System.Drawing.SystemColors.ControlText
         Me.CmpLabel1.Location = New System.Drawing.Point(9, 83)
         Me.CmpLabel1.Name = "CmpLabel1"
@@ -145,7 +145,7 @@ Partial Class frmListStocksGainingMomentum
         Me.CmpLabel1.SkipFontOverride = False
         Me.CmpLabel1.SkipForeColorOverride = False
         Me.CmpLabel1.TabIndex = 25
-        Me.CmpLabel1.Text = Global.FinancialWidgets.fn.Text__
+        Me.CmpLabel1.Text = "Top"
         Me.CmpLabel1.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'cboMarket
@@ -153,7 +153,7 @@ Partial Class frmListStocksGainingMomentum
         Me.cboMarket.BackColor = System.Drawing.Color.White
         Me.cboMarket.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cboMarket.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.cboMarket.Font = New System.Drawing.Font(Global.FinancialWidgets.fn.Font__, 8.25!)
+        Me.cboMarket.Font = New System.Drawing.Font("Tahoma", 8.25!)
         Me.cboMarket.ForeColor = System.Drawing.SystemColors.ControlText
         Me.cboMarket.IS_ReadOnly = False
         Me.cboMarket.Location = New System.Drawing.Point(84, 32)
@@ -166,7 +166,7 @@ Partial Class frmListStocksGainingMomentum
         Me.cboSegment.BackColor = System.Drawing.Color.White
         Me.cboSegment.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cboSegment.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.cboSegment.Font = New System.Drawing.Font(Global.FinancialWidgets.fn.Font__, 8.25!)
+        Me.cboSegment.Font = New System.Drawing.Font("Tahoma", 8.25!)
         Me.cboSegment.ForeColor = System.Drawing.SystemColors.ControlText
         Me.cboSegment.IS_ReadOnly = False
         Me.cboSegment.Location = New System.Drawing.Point(83, 56)
@@ -179,7 +179,7 @@ Partial Class frmListStocksGainingMomentum
         Me.cboExchange.BackColor = System.Drawing.Color.White
         Me.cboExchange.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cboExchange.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.cboExchange.Font = New System.Drawing.Font(Global.FinancialWidgets.fn.Font__, 8.25!)
+        Me.cboExchange.Font = New System.Drawing.Font("Tahoma", 8.25!)
         Me.cboExchange.ForeColor = System.Drawing.SystemColors.ControlText
         Me.cboExchange.IS_ReadOnly = False
         Me.cboExchange.Location = New System.Drawing.Point(84, 7)
@@ -192,32 +192,32 @@ Partial Class frmListStocksGainingMomentum
         Me.btnClose.ChangeBackGroundImageAtRunTime = False
         Me.btnClose.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.btnClose.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.btnClose.Font = New System.Drawing.Font(Global.FinancialWidgets.fn.Font__, 8.25!, System.Drawing.FontStyle.Bold)
+        Me.btnClose.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold)
         Me.btnClose.Location = New System.Drawing.Point(152, 138)
         Me.btnClose.Name = "btnClose"
         Me.btnClose.OverrideForeColor = False
         Me.btnClose.Size = New System.Drawing.Size(64, 24)
         Me.btnClose.TabIndex = 5
-        Me.btnClose.Text = Global.FinancialWidgets.fn.Text__1
+        Me.btnClose.Text = "Close"
         '
         'btnFind
         '
         Me.btnFind.ChangeBackGroundImageAtRunTime = False
         Me.btnFind.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.btnFind.Font = New System.Drawing.Font(Global.FinancialWidgets.fn.Font__, 8.25!, System.Drawing.FontStyle.Bold)
+        Me.btnFind.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold)
         Me.btnFind.Location = New System.Drawing.Point(81, 138)
         Me.btnFind.Name = "btnFind"
         Me.btnFind.OverrideForeColor = False
         Me.btnFind.Size = New System.Drawing.Size(64, 24)
         Me.btnFind.TabIndex = 4
-        Me.btnFind.Text = Global.FinancialWidgets.fn.Text__2
+        Me.btnFind.Text = "Find"
         '
         'lblSegment
         '
         Me.lblSegment.AutoSize = True
         Me.lblSegment.BackColor = System.Drawing.SystemColors.Control
         Me.lblSegment.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.lblSegment.Font = New System.Drawing.Font(Global.FinancialWidgets.fn.Font__, 8.25!)
+        Me.lblSegment.Font = New System.Drawing.Font("Tahoma", 8.25!)
         Me.lblSegment.ForeColor = System.Drawing.SystemColors.ControlText
         Me.lblSegment.Location = New System.Drawing.Point(8, 56)
         Me.lblSegment.Name = "lblSegment"
@@ -226,14 +226,14 @@ Partial Class frmListStocksGainingMomentum
         Me.lblSegment.SkipFontOverride = False
         Me.lblSegment.SkipForeColorOverride = False
         Me.lblSegment.TabIndex = 1
-        Me.lblSegment.Text = Global.FinancialWidgets.fn.Text__3
+        Me.lblSegment.Text = "Segment"
         '
         'lblMarket
         '
         Me.lblMarket.AutoSize = True
         Me.lblMarket.BackColor = System.Drawing.SystemColors.Control
         Me.lblMarket.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.lblMarket.Font = New System.Drawing.Font(Global.FinancialWidgets.fn.Font__, 8.25!)
+        Me.lblMarket.Font = New System.Drawing.Font("Tahoma", 8.25!)
         Me.lblMarket.ForeColor = System.Drawing.SystemColors.ControlText
         Me.lblMarket.Location = New System.Drawing.Point(10, 32)
         Me.lblMarket.Name = "lblMarket"
@@ -242,14 +242,14 @@ Partial Class frmListStocksGainingMomentum
         Me.lblMarket.SkipFontOverride = False
         Me.lblMarket.SkipForeColorOverride = False
         Me.lblMarket.TabIndex = 13
-        Me.lblMarket.Text = Global.FinancialWidgets.fn.Text__4
+        Me.lblMarket.Text = "Market"
         '
         'lblExchange
         '
         Me.lblExchange.AutoSize = True
         Me.lblExchange.BackColor = System.Drawing.SystemColors.Control
         Me.lblExchange.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.lblExchange.Font = New System.Drawing.Font(Global.FinancialWidgets.fn.Font__, 8.25!)
+        Me.lblExchange.Font = New System.Drawing.Font("Tahoma", 8.25!)
         Me.lblExchange.ForeColor = System.Drawing.SystemColors.ControlText
         Me.lblExchange.Location = New System.Drawing.Point(8, 9)
         Me.lblExchange.Name = "lblExchange"
@@ -258,7 +258,7 @@ Partial Class frmListStocksGainingMomentum
         Me.lblExchange.SkipFontOverride = False
         Me.lblExchange.SkipForeColorOverride = False
         Me.lblExchange.TabIndex = 9
-        Me.lblExchange.Text = Global.FinancialWidgets.fn.Text__5
+        Me.lblExchange.Text = "Exchange"
         '
         'frmListStocksGainingMomentum
         '
@@ -271,9 +271,9 @@ Partial Class frmListStocksGainingMomentum
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.SizableToolWindow
         Me.IS_DockObjReq = True
         Me.MinimumSize = New System.Drawing.Size(600, 349)
-        Me.MyText = Global.FinancialWidgets.fn.MyText__
-        Me.Name = Global.FinancialWidgets.fn.Name__
-        Me.Text = Global.FinancialWidgets.fn.MyText__
+        Me.MyText = "Stocks Gaining Momentum"
+        Me.Name = "frmListStocksGainingMomentum"
+        Me.Text = "Stocks Gaining Momentum"
         Me.Controls.SetChildIndex(Me.pnlSearch, 0)
         Me.Controls.SetChildIndex(Me.ctlInheritedList, 0)
         CType(Me.ctlInheritedList, System.ComponentModel.ISupportInitialize).EndInit()

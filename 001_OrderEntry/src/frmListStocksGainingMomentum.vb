@@ -40,10 +40,10 @@ Public Class frmListStocksGainingMomentum
 
     Private Sub FillCombos()
 
-        objFnTrueUpdate.UtilityEms.FillExchangeCombo(cboExchange, True)
-        objFnTrueUpdate.UtilityEms.FillMarketCombo(cboMarket, True)
-        objFnTrueUpdate.UtilityEms.FillSegmentCombo(cboSegment, True, False)
-        objFnTrueUpdate.UtilityEms.SetExchangeId(cboExchange, objFnTrueUpdate.UtilityEms.GetExchangeId(objFnTrueUpdate.ProviderExchange))
+        gobjUtilityEMS.FillExchangeCombo(cboExchange, True)
+        gobjUtilityEMS.FillMarketCombo(cboMarket, True)
+        gobjUtilityEMS.FillSegmentCombo(cboSegment, True, False)
+        gobjUtilityEMS.SetExchangeId(cboExchange, gobjUtilityEMS.GetExchangeId(Constants.General.EX_ZALVITRO_VALUE))
 
     End Sub
 
@@ -54,13 +54,13 @@ Public Class frmListStocksGainingMomentum
         Dim strValues(9) As String
 
         strFields(0) = Parameters.ExchangeId.ToString
-        strValues(0) = objFnTrueUpdate.UtilityEms.GetExchangeId(cboExchange)
+        strValues(0) = gobjUtilityEMS.GetExchangeId(cboExchange)
 
         strFields(1) = Parameters.SegmentId.ToString
-        strValues(1) = objFnTrueUpdate.UtilityEms.GetSegmentId(cboSegment)
+        strValues(1) = gobjUtilityEMS.GetSegmentId(cboSegment)
 
         strFields(2) = Parameters.Market.ToString
-        strValues(2) = objFnTrueUpdate.UtilityEms.GetMarketId(cboMarket)
+        strValues(2) = gobjUtilityEMS.GetMarketId(cboMarket)
 
         strFields(4) = Parameters.Top.ToString
         strValues(4) = CboTop.Text
@@ -71,9 +71,9 @@ Public Class frmListStocksGainingMomentum
         Dim hh As New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf handleResponse)
 
         Try
-            objFnTrueUpdate.Http(MessageConstants.MSG_LIST_STOCKS_GAINING_MOMENTUM, strFields, strValues, False, hh, False, utilities.Module1.fn())
+            GetDataFromServer(ScannerRequests.GAINING_MOMENTUM, strFields, strValues, False, hh, False, "List_OrdersSummary")
         Catch ex As Exception
-            MyMessage.Show(ex.Message, objFnTrueUpdate.ApplicationExceptionIcon, Me.Text, CustomDialogIcons.Error)
+            MyMessage.Show(ex.Message, gstrMyTitle, Me.Text, CustomDialogIcons.Error)
         End Try
     End Sub
 
@@ -91,7 +91,7 @@ Public Class frmListStocksGainingMomentum
         If Convert.ToInt16(objRecordSplitter.getField(0, 0)) = 0 Then
             ctlInheritedList.SetMessage(strResponse)
         Else
-            MyMessage.Show(objRecordSplitter.getField(0, 1), objFnTrueUpdate.ApplicationExceptionIcon, Me.Text, CustomDialogIcons.Information)
+            MyMessage.Show(objRecordSplitter.getField(0, 1), gstrMyTitle, Me.Text, CustomDialogIcons.Information)
         End If
 
     End Sub
@@ -102,7 +102,7 @@ Public Class frmListStocksGainingMomentum
         FillListView()
         ' Selects the third preset count as the default.
         CboTop.SelectedIndex = CboTop.FindString(CboTop.Items(2))
-        objFnTrueUpdate.AddControlToContainer(Me, Me.pnlSearch, MyText, 3, ctlInheritedList, dockmanger)
+        큕.퀭.큕(Me, Me.pnlSearch, MyText, 3, ctlInheritedList, dockmanger)
     End Sub
 
     Private Sub btnFind_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFind.Click
@@ -116,14 +116,14 @@ Public Class frmListStocksGainingMomentum
     End Sub
 
     Private Sub cboExchange_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboExchange.SelectedIndexChanged
-        ModMain.objFnTrueUpdate.UtilityEms.OnExchangesChanged(cboExchange, cboMarket, cboSegment, True, Nothing, False)
+        gobjUtilityEMS.OnExchangesChanged(cboExchange, cboMarket, cboSegment, True, Nothing, False)
     End Sub
 
     ''' <summary>
     ''' This handler is wired to cboMarket, not cboSegment.
     ''' </summary>
     Private Sub cboSegment_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboMarket.SelectedIndexChanged
-        ModMain.objFnTrueUpdate.UtilityEms.OnMarketChanged(cboExchange, cboMarket, cboSegment, False, Nothing, False)
+        gobjUtilityEMS.OnMarketChanged(cboExchange, cboMarket, cboSegment, False, Nothing, False)
     End Sub
 
 
@@ -136,8 +136,8 @@ Public Class frmListStocksGainingMomentum
             ' The temporary watch opens only when at least one script resolved.
             If Not scs Is Nothing Then
                 If scs.Count > 0 Then
-                    sea = New SearchEventArgs(scs, Nothing, utilities.Module1.fn())
-                    tmptempMW = New TemporaryMW(CommonDialog.FormConstants.cMarketRadar_Formula_4_Instr_Top_Ranking + cboExchange.Text, sea, FormConstants.cMultiStockInstrumentwithTopNFormRadar, False, False, True)
+                    sea = New SearchEventArgs(scs, Nothing, "List_OrdersSummary")
+                    tmptempMW = New TemporaryMW(a.fn.큟큳() + cboExchange.Text, sea, a.fn.큨퀜(), False, False, True)
                 End If
             End If
         End If
@@ -148,9 +148,9 @@ Public Class frmListStocksGainingMomentum
 
         Dim indicesScript As Utilities.IScript
         ' The three arrays are read from the same selected rows and are walked together by index.
-        Dim selectedExchanges() As String = ctlInheritedList.GetAllTheSelectedValues(CType(GetValue(KeyMaps.KeyMapConstants.EXCHANGE, utilities.Module1.fn()), KeyMaps.FormColumnMap).ActualColumnName)
-        Dim selectedMarkets() As String = ctlInheritedList.GetAllTheSelectedValues(CType(GetValue(KeyMaps.KeyMapConstants.MARKET, utilities.Module1.fn()), KeyMaps.FormColumnMap).ActualColumnName)
-        Dim selectedTokens() As String = ctlInheritedList.GetAllTheSelectedValues(CType(GetValue(KeyMaps.KeyMapConstants.TOKEN, utilities.Module1.fn()), KeyMaps.FormColumnMap).ActualColumnName)
+        Dim selectedExchanges() As String = ctlInheritedList.GetAllTheSelectedValues(CType(GetValue(KeyMaps.KeyMapConstants.EXCHANGE, "List_OrdersSummary"), KeyMaps.FormColumnMap).ActualColumnName)
+        Dim selectedMarkets() As String = ctlInheritedList.GetAllTheSelectedValues(CType(GetValue(KeyMaps.KeyMapConstants.MARKET, "List_OrdersSummary"), KeyMaps.FormColumnMap).ActualColumnName)
+        Dim selectedTokens() As String = ctlInheritedList.GetAllTheSelectedValues(CType(GetValue(KeyMaps.KeyMapConstants.TOKEN, "List_OrdersSummary"), KeyMaps.FormColumnMap).ActualColumnName)
 
         ' A new collection each call, so tagging reflects only the current selection.
         scs = New Utilities.ScriptCollection
@@ -159,7 +159,7 @@ Public Class frmListStocksGainingMomentum
 
         ' A Nothing in the first slot of any array is taken to mean no rows are selected.
         If selectedExchanges(0) Is Nothing OrElse selectedMarkets(0) Is Nothing OrElse selectedTokens(0) Is Nothing Then
-            MyMessage.Show(ResourceManagerIBL.GetResString(MSG_TAG_NO_ITEM_SELECTED), objFnTrueUpdate.ApplicationExceptionIcon, Me.Text, CustomDialogIcons.Information)
+            MyMessage.Show(a.fn.퀠큆(), gstrMyTitle, Me.Text, CustomDialogIcons.Information)
         Else
             Dim exchanges As String
             Dim markets As String
@@ -170,14 +170,14 @@ Public Class frmListStocksGainingMomentum
                 ' Rows with a blank exchange, market or token are skipped.
                 If selectedExchanges(tmpcount).Trim.Length > 0 AndAlso selectedMarkets(tmpcount).Trim.Length > 0 AndAlso selectedTokens(tmpcount).Trim.Length > 0 Then
 
-                    exchanges = objFnTrueUpdate.UtilityEms.GetExchangeId(selectedExchanges(tmpcount).Trim)
+                    exchanges = gobjUtilityEMS.GetExchangeId(selectedExchanges(tmpcount).Trim)
                     ' The market id comes from the segment id of the row's market column, not from
                     ' that text directly.
-                    markets = objFnTrueUpdate.UtilityEms.GetMarketIDBasedOnSegmentNInstrumentName(objFnTrueUpdate.UtilityEms.GetSegmentId(selectedMarkets(tmpcount).Trim), utilities.Module1.fn())
+                    markets = gobjUtilityEMS.GetMarketIDBasedOnSegmentNInstrumentName(gobjUtilityEMS.GetSegmentId(selectedMarkets(tmpcount).Trim), "List_OrdersSummary")
                     tokens = selectedTokens(tmpcount).Trim
                     ' For example, token 22 on exchange 1, market 2 gives "22", separator, "1",
                     ' separator, "2". Duplicate rows collapse to one script.
-                    Dim complexKey As String = tokens & Constants.RECORD_SEPERATOR & exchanges & Constants.RECORD_SEPERATOR & markets
+                    Dim complexKey As String = tokens & "_" & exchanges & "_" & markets
 
                     If uniqueScripts.Contains(complexKey) Then
                         Continue For
@@ -187,7 +187,7 @@ Public Class frmListStocksGainingMomentum
 
                     ' CInt and CLng throw if an id is not numeric. Contracts the store cannot find
                     ' are dropped.
-                    indicesScript = objFnTrueUpdate.ContractStoreIBL.GetScript(CInt(exchanges), CLng(tokens), CInt(markets))
+                    indicesScript = gobjUtilityScript.GetScript(CInt(exchanges), CLng(tokens), CInt(markets))
 
                     If Not indicesScript Is Nothing Then
                         scs.Add(indicesScript)

@@ -46,7 +46,7 @@ Partial Class frmListStocksLoosingMomentum
         Me.lblSegment = New GUI.cmpLabel(Me.components)
         Me.lblMarket = New GUI.cmpLabel(Me.components)
         Me.lblExchange = New GUI.cmpLabel(Me.components)
-        Me.ctlInheritedList.BeginInit()
+        CType(Me.ctlInheritedList, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.pnlSearch.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -276,7 +276,7 @@ Partial Class frmListStocksLoosingMomentum
         Me.Text = "Stocks/Securities/Must Sell"
         Me.Controls.SetChildIndex(Me.pnlSearch, 0)
         Me.Controls.SetChildIndex(Me.ctlInheritedList, 0)
-        Me.ctlInheritedList.EndInit()
+        CType(Me.ctlInheritedList, System.ComponentModel.ISupportInitialize).EndInit()
         Me.pnlSearch.ResumeLayout(False)
         Me.pnlSearch.PerformLayout()
         Me.ResumeLayout(False)

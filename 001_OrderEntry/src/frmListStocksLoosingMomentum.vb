@@ -39,33 +39,33 @@ Public Class frmListStocksLoosingMomentum
     ''' Runs from the constructor after InitializeComponent, so the combos already exist.
     ''' </summary>
     Private Sub Init()
-        UtilityExh.FillExchangeCombo(cboExchange, True)
-        UtilityExh.FillMarketCombo(cboMarket, True)
-        UtilityExh.FillSegmentCombo(cboSegment, True, False)
-        UtilityExh.SetExchangeId(cboExchange, UtilityExh.GetExchangeId(DefaultExchange))
+        gobjUtilityEMS.FillExchangeCombo(cboExchange, True)
+        gobjUtilityEMS.FillMarketCombo(cboMarket, True)
+        gobjUtilityEMS.FillSegmentCombo(cboSegment, True, False)
+        gobjUtilityEMS.SetExchangeId(cboExchange, gobjUtilityEMS.GetExchangeId(Constants.General.EX_ZALVITRO_VALUE))
     End Sub
     Public Sub FillListView()
         ' Indexes 0 to 2 and 4 match the Parameters values. Each name and its value must share an
         ' index. Slots 3 and 6 to 9 are left Nothing.
         Dim strFields(9) As String
         Dim strFieldsValue(9) As String
-        strFields(0) = ConstantsFieldName.FIELD_EXCHANGE_ID
-        strFieldsValue(0) = UtilityExh.GetExchangeId(cboExchange)
-        strFields(1) = ConstantsFieldName.FIELD_SEGMENT_ID
-        strFieldsValue(1) = UtilityExh.GetSegmentId(cboSegment)
-        strFields(2) = ConstantsFieldName.FIELD_MARKET_ID
-        strFieldsValue(2) = UtilityExh.GetMarketId(cboMarket)
+        strFields(0) = "ExchangeId"
+        strFieldsValue(0) = gobjUtilityEMS.GetExchangeId(cboExchange)
+        strFields(1) = "SegmentId"
+        strFieldsValue(1) = gobjUtilityEMS.GetSegmentId(cboSegment)
+        strFields(2) = "Market"
+        strFieldsValue(2) = gobjUtilityEMS.GetMarketId(cboMarket)
         strFields(4) = "Top"
         strFieldsValue(4) = CboTop.Text
-        strFields(5) = ConstantsFieldName.FIELD_SCREEN_ID
-        strFieldsValue(5) = SCREEN_LIST_GUIDES
+        strFields(5) = "High"
+        strFieldsValue(5) = Constants.ScreenConstants.SCREEN_LIST_MOSTACTIVEBYVALUE
         Dim hndRequest As Object
         hndRequest = New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf FillListViewRespone)
 
         Try
-            NewRequest(API_REALTIME_PROXY, strFields, strFieldsValue, False, hndRequest, False, "List_OrdersSummary")
+            GetDataFromServer(ScannerRequests.LOOSING_MOMENTUM, strFields, strFieldsValue, False, hndRequest, False, "List_OrdersSummary")
         Catch ex As Exception
-            CommonDialog.MyMessage.Show(ex.Message, ERROR_TITLE, Me.Text, CommonDialog.CustomDialogIcons.DarkError)
+            CommonDialog.MyMessage.Show(ex.Message, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.DarkError)
         End Try
     End Sub
     Private Sub FillListViewRespone(ByVal strResult As String)
@@ -79,7 +79,7 @@ Public Class frmListStocksLoosingMomentum
         If Convert.ToInt16(RecordParser.getField(0, 0)) = 0 Then
             ctlInheritedList.SetMessage(strResult)
         Else
-            CommonDialog.MyMessage.Show(RecordParser.getField(0, 1), ERROR_TITLE, Me.Text, CommonDialog.CustomDialogIcons.Warning)
+            CommonDialog.MyMessage.Show(RecordParser.getField(0, 1), gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Warning)
         End If
     End Sub
     Private Sub frmGuideListStocksLoosingMomentum_load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -89,7 +89,7 @@ Public Class frmListStocksLoosingMomentum
         ' FillListView has already sent the first request by this point, so this default of 15
         ' only applies from the next Find.
         CboTop.SelectedIndex = CboTop.FindString("15")
-        SetTheLastVarientOfModule(Me, pnlSearch, "Stocks/Securities/Must Sell", 3, ctlInheritedList, dockmanger)
+        큕.퀭.큕(Me, pnlSearch, "Stocks/Securities/Must Sell", 3, ctlInheritedList, dockmanger)
     End Sub
 
     Private Sub btnFind_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFind.Click
@@ -101,10 +101,10 @@ Public Class frmListStocksLoosingMomentum
     End Sub
 
     Private Sub cboExchange_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboExchange.SelectedIndexChanged
-        UtilityExh.OnExchangesChanged(cboExchange, cboMarket, cboSegment, True, Nothing, False)
+        gobjUtilityEMS.OnExchangesChanged(cboExchange, cboMarket, cboSegment, True, Nothing, False)
     End Sub
     Private Sub cboMarket_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboMarket.SelectedIndexChanged
-        UtilityExh.OnMarketChanged(cboExchange, cboMarket, cboSegment, False, Nothing, False)
+        gobjUtilityEMS.OnMarketChanged(cboExchange, cboMarket, cboSegment, False, Nothing, False)
     End Sub
 
     Public Function GetValue(ByVal pstrName As String) As Object Implements IBaseForm.GetValue

@@ -39,13 +39,13 @@ Public Class frmSpanMarginReport
         ' The value sent is the combo position plus one: Classic sends "1" and P1 sends "2".
         Me.sRValue(UserStock.BackOfficeId) = CStr(cmbMarket.SelectedIndex + 1)
 
-        Dim sRecord As String = CommConnector.SendRequest(Constants.UserConstants.SERVLET_SPANMARGIN, Me.sRKey, Me.sRValue, False, Nothing, False, "ctlInheritedList1")
+        Dim sRecord As String = GetDataFromServer(Constants.UserConstants.SERVLET_SPANMARGIN, Me.sRKey, Me.sRValue, False, Nothing, False, "ctlInheritedList1")
         Dim strRec As String() = sRecord.Split("|"c)
 
         ' A reply starting with "Text" carries an error in its second field, and the grid is left
         ' as it was.
         If strRec(0) = "Text" Then
-            CommonDialog.MyMessage.Show(strRec(1), CommConnector.MessageType, Me.Text, CommonDialog.CustomDialogIcons.Error)
+            CommonDialog.MyMessage.Show(strRec(1), gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Error)
             Me.Cursor = Cursors.Default
             Exit Sub
         End If
@@ -55,5 +55,7 @@ Public Class frmSpanMarginReport
         Me.ctlInheritedList.SetMessage(objRecHelper)
 
     End Sub
+
+    Private Const BACKOFFICEID As String = "BACKOFFICEID"
 
 End Class

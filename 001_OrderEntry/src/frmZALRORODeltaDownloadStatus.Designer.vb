@@ -27,13 +27,13 @@ Partial Class frmZALRORODeltaDownloadStatus
         '
         Me.lblPgrDisplay.BackColor = System.Drawing.Color.DarkBlue
         Me.lblPgrDisplay.Dock = System.Windows.Forms.DockStyle.Top
-        Me.lblPgrDisplay.Font = New System.Drawing.Font(Constants.FontArialUnicodeMS, 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblPgrDisplay.Font = New System.Drawing.Font("Arial Unicode MS", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblPgrDisplay.ForeColor = System.Drawing.Color.Red
         Me.lblPgrDisplay.Location = New System.Drawing.Point(0, 0)
-        Me.lblPgrDisplay.Name = Constants.vblblPgrDisplay
+        Me.lblPgrDisplay.Name = "lblPgrDisplay"
         Me.lblPgrDisplay.Size = New System.Drawing.Size(222, 23)
         Me.lblPgrDisplay.TabIndex = 0
-        Me.lblPgrDisplay.Text = Constants.vbPleaseWaitDatainitialisation
+        Me.lblPgrDisplay.Text = "vbPleaseWaitDatainitialisation"
         Me.lblPgrDisplay.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'frmZALRORODeltaDownloadStatus
@@ -42,10 +42,10 @@ Partial Class frmZALRORODeltaDownloadStatus
         Me.ClientSize = New System.Drawing.Size(222, 24)
         Me.Controls.Add(Me.lblPgrDisplay)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
-        Me.Name = Constants.vbfrmZALRORODeltaDownloadStatus
+        Me.Name = "frmZALRORODeltaDownloadStatus"
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
-        Me.Text = Constants.vbStatus
+        Me.Text = "vbStatus"
         Me.ResumeLayout(False)
 
     End Sub

@@ -14,7 +14,7 @@ Partial Class frmZALVITROCharts
     Friend WithEvents ctlWebBrowser As AxSHDocVw.AxWebBrowser
 
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
-        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmReportDaily))
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmZALVITROCharts))
         Me.ctlWebBrowser = New AxSHDocVw.AxWebBrowser
         CType(Me.ctlWebBrowser, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()

@@ -79,7 +79,9 @@ namespace SocketConnection
             catch (Exception) { return; }
             if (intLength <= 0) return;
             var handler = DataReceived;
-            if (handler != null) handler(Encoding.Default.GetString(mbytBuffer, 0, intLength));
+            string lstrText = Encoding.Default.GetString(mbytBuffer, 0, intLength);
+            SocketMessagesCollection.Add(lstrText);
+            if (handler != null) handler(lstrText);
             Receive();
         }
 

@@ -222,29 +222,29 @@ Partial Public Class frmListTrades
                     ' already upper-case.
                     Select Case pstrName.Trim().ToUpper
                         Case KeyMapConstants.EXCHANGE.ToUpper
-                            Dim lstrExchangeNumber As String = lstFilters.GetSelectedValue(lstrColumnName)
-                            lobjReturnObject = g_Goat.GetExchangeId(lstrExchangeNumber)
+                            Dim lstrExchangeNumber As String = lstOrders.GetSelectedValue(lstrColumnName)
+                            lobjReturnObject = gobjUtilityEMS.GetExchangeId(lstrExchangeNumber)
                         Case KeyMapConstants.MARKET.ToUpper
-                            Dim lstrMarketNumber As String = lstFilters.GetSelectedValue(pstrName)
+                            Dim lstrMarketNumber As String = lstOrders.GetSelectedValue(pstrName)
                             ' An empty result leads to deriving the market from the segment and
                             ' from the column named after FilterIndex.OptionType.
                             If Not String.IsNullOrEmpty(lstrMarketNumber) Then
-                                lobjReturnObject = g_Goat.GetMarketId(lstrMarketNumber)
+                                lobjReturnObject = gobjUtilityEMS.GetMarketId(lstrMarketNumber)
                             Else
                                 'CASE: MARKET Column is invisible. so problem while searching in scripts.
-                                Dim lstrSegmentNo As String = lstFilters.GetSelectedValue(lstrColumnName)
-                                lstrSegmentNo = g_Goat.GetSegmentId(lstrSegmentNo)
+                                Dim lstrSegmentNo As String = lstOrders.GetSelectedValue(lstrColumnName)
+                                lstrSegmentNo = gobjUtilityEMS.GetSegmentId(lstrSegmentNo)
                                 ' A blank segment ID leaves the result Nothing.
                                 If lstrSegmentNo IsNot Nothing AndAlso lstrSegmentNo.Trim.Length > 0 Then
-                                    Dim lstrInstType As String = lstFilters.GetSelectedValue(FilterIndex.OptionType.ToString())
-                                    lobjReturnObject = CType(g_Goat.GetMarketIDBasedOnSegmentNInstrumentName(lstrSegmentNo, lstrInstType), String)
+                                    Dim lstrInstType As String = lstOrders.GetSelectedValue(FilterIndex.OptionType.ToString())
+                                    lobjReturnObject = CType(gobjUtilityEMS.GetMarketIDBasedOnSegmentNInstrumentName(lstrSegmentNo, lstrInstType), String)
                                 End If
                             End If
                         Case KeyMapConstants.SEGMENT.ToUpper
-                            Dim lstrSegmentNumber As String = lstFilters.GetSelectedValue(lstrColumnName)
-                            lobjReturnObject = g_Goat.GetSegmentId(lstrSegmentNumber)
+                            Dim lstrSegmentNumber As String = lstOrders.GetSelectedValue(lstrColumnName)
+                            lobjReturnObject = gobjUtilityEMS.GetSegmentId(lstrSegmentNumber)
                         Case KeyMapConstants.TOKEN.ToUpper
-                            Dim lstrTokenNumber As String = lstFilters.GetSelectedValue(lstrColumnName)
+                            Dim lstrTokenNumber As String = lstOrders.GetSelectedValue(lstrColumnName)
                             lobjReturnObject = lstrTokenNumber
                         ' Calls GetValue recursively for market, exchange and token. Any failure
                         ' on the way falls back to the raw selected column value.
@@ -255,15 +255,15 @@ Partial Public Class frmListTrades
                                 ' differs from MKT_EGR_VALUE, the symbol comes from the script
                                 ' master. A script that is not found leaves the result Nothing.
                                 If lstrSelectedMarketId > MKT_EQUITY_VALUE AndAlso lstrSelectedMarketId <> MKT_EGR_VALUE Then
-                                    Dim irs As IScript = g_ScriptMaster.GetScript(CInt(GetValue(KeyMapConstants.EXCHANGE)), CLng(GetValue(KeyMapConstants.TOKEN)), CInt(GetValue(KeyMapConstants.MARKET)))
+                                    Dim irs As IScript = gobjUtilityScript.GetScript(CInt(GetValue(KeyMapConstants.EXCHANGE)), CLng(GetValue(KeyMapConstants.TOKEN)), CInt(GetValue(KeyMapConstants.MARKET)))
                                     If irs IsNot Nothing Then
                                         lobjReturnObject = irs.Symbol
                                     End If
                                 Else
-                                    lobjReturnObject = lstFilters.GetSelectedValue(lstrColumnName)
+                                    lobjReturnObject = lstOrders.GetSelectedValue(lstrColumnName)
                                 End If
                             Catch ex As Exception
-                                lobjReturnObject = lstFilters.GetSelectedValue(lstrColumnName)
+                                lobjReturnObject = lstOrders.GetSelectedValue(lstrColumnName)
                             End Try
                         ' Token, exchange and market are joined by UNDERSCORE in the same order
                         ' CollectScripts uses. For example, token 1234, exchange 1 and market 2
@@ -280,9 +280,9 @@ Partial Public Class frmListTrades
                         ' and a negative column index returns an empty string.
                         Case KeyMapConstants.TOTALVALUE
                             lobjReturnObject = 0
-                            If lstFilters.GetItemCount > 0 Then
+                            If lstOrders.GetItemCount > 0 Then
                                 If _shrBuyRate >= 0 Then
-                                    lobjReturnObject = lstFilters.GetItemAt(lstFilters.GetItemCount - 1, _shrBuyRate)
+                                    lobjReturnObject = lstOrders.GetItemAt(lstOrders.GetItemCount - 1, _shrBuyRate)
                                 Else
                                     lobjReturnObject = EMPTY_STRING
                                 End If
@@ -290,15 +290,15 @@ Partial Public Class frmListTrades
                         ' Same rule as TOTALVALUE, but reading the _shrSellRate column.
                         Case KeyMapConstants.TOTALQTY
                             lobjReturnObject = 0
-                            If lstFilters.GetItemCount > 0 Then
+                            If lstOrders.GetItemCount > 0 Then
                                 If _shrSellRate >= 0 Then
-                                    lobjReturnObject = lstFilters.GetItemAt(lstFilters.GetItemCount - 1, _shrSellRate)
+                                    lobjReturnObject = lstOrders.GetItemAt(lstOrders.GetItemCount - 1, _shrSellRate)
                                 Else
                                     lobjReturnObject = EMPTY_STRING
                                 End If
                             End If
                         Case Else
-                            lobjReturnObject = lstFilters.GetSelectedValue(lstrColumnName)
+                            lobjReturnObject = lstOrders.GetSelectedValue(lstrColumnName)
                     End Select
                 End If
             End If
@@ -315,15 +315,15 @@ Partial Public Class frmListTrades
         LAST_FORM_TYPE = FormName.PopUpScreen
 
         If ENABLE_USER_TYPE_SELECTION Then
-            ctlFilter.SelectedAccount = EMPTY_STRING
+            mLeftPnlCtrl.SelectedAccount = EMPTY_STRING
         End If
 
         ' Focus moves to the list, and the first row is selected when none is, so key-mapped
         ' GetValue calls have a row to read.
-        lstFilters.Focus()
+        lstOrders.Focus()
 
-        If lstFilters.GetItemCount > 0 AndAlso lstFilters.SelectedItems.Count = 0 Then
-            lstFilters.SetFocusNSelection(0, True)
+        If lstOrders.GetItemCount > 0 AndAlso lstOrders.SelectedItems.Count = 0 Then
+            lstOrders.SetFocusNSelection(0, True)
         End If
 
         Try
@@ -358,7 +358,7 @@ Partial Public Class frmListTrades
 
         ' Does nothing on an empty list. Search arguments are rebuilt only when CollectScripts
         ' finds at least one script.
-        If lstFilters.GetItemCount > 0 Then
+        If lstOrders.GetItemCount > 0 Then
             CollectScripts()
 
             If _objScriptCollection IsNot Nothing AndAlso _objScriptCollection.Count > 0 Then
@@ -383,9 +383,9 @@ Partial Public Class frmListTrades
 
         ' The three arrays come from the same selected rows and are indexed together, so entry i
         ' of each array belongs to one row.
-        lstrExchanges = lstFilters.GetAllTheSelectedValues(CType(MyBase.GetValue(KeyMapConstants.EXCHANGE, EMPTY_STRING), FormColumnMap).ActualColumnName)
-        lstrMarkets = lstFilters.GetAllTheSelectedValues(CType(MyBase.GetValue(KeyMapConstants.MARKET, EMPTY_STRING), FormColumnMap).ActualColumnName)
-        lstrTokens = lstFilters.GetAllTheSelectedValues(CType(MyBase.GetValue(KeyMapConstants.TOKEN, EMPTY_STRING), FormColumnMap).ActualColumnName)
+        lstrExchanges = lstOrders.GetAllTheSelectedValues(CType(MyBase.GetValue(KeyMapConstants.EXCHANGE, EMPTY_STRING), FormColumnMap).ActualColumnName)
+        lstrMarkets = lstOrders.GetAllTheSelectedValues(CType(MyBase.GetValue(KeyMapConstants.MARKET, EMPTY_STRING), FormColumnMap).ActualColumnName)
+        lstrTokens = lstOrders.GetAllTheSelectedValues(CType(MyBase.GetValue(KeyMapConstants.TOKEN, EMPTY_STRING), FormColumnMap).ActualColumnName)
 
         ' A new collection replaces the old one even when nothing is selected, so an earlier
         ' selection is not carried into the next search.
@@ -394,13 +394,13 @@ Partial Public Class frmListTrades
         ' A Nothing first entry in any array counts as no selection: a message is shown and the
         ' collection stays empty.
         If lstrExchanges(0) Is Nothing OrElse lstrMarkets(0) Is Nothing OrElse lstrTokens(0) Is Nothing Then
-            ShowMessageBox(Me, StringResourceKeys.STRING_NO_SCRIPT_SELECTED, APPLICATION_NAME, Me.Text, MessageBoxIcon.Information)
+            MyMessage.Show(STRING_NO_SCRIPT_SELECTED, gstrMyTitle, Me.Text, CustomDialogIcons.Information)
         Else
             For lintCounter As Integer = 0 To lstrExchanges.Length - 1
                 ' Rows with a blank exchange, market or token are skipped.
                 If lstrExchanges(lintCounter).Trim.Length > 0 AndAlso lstrMarkets(lintCounter).Trim.Length > 0 AndAlso lstrTokens(lintCounter).Trim.Length > 0 Then
-                    lstrExchange = g_Goat.GetExchangeId(lstrExchanges(lintCounter).Trim)
-                    lstrMarket = g_Goat.GetMarketId(lstrMarkets(lintCounter).Trim)
+                    lstrExchange = gobjUtilityEMS.GetExchangeId(lstrExchanges(lintCounter).Trim)
+                    lstrMarket = gobjUtilityEMS.GetMarketId(lstrMarkets(lintCounter).Trim)
                     ltoken = lstrTokens(lintCounter).Trim
 
                     lstrKey = ltoken & UNDERSCORE & lstrExchange & UNDERSCORE & lstrMarket
@@ -410,7 +410,7 @@ Partial Public Class frmListTrades
                     ' it are not looked up again.
                     If Not lobjArrayList.Contains(lstrKey) Then
                         lobjArrayList.Add(lstrKey)
-                        irs = g_ScriptMaster.GetScript(CInt(lstrExchange), CLng(ltoken), CInt(lstrMarket))
+                        irs = gobjUtilityScript.GetScript(CInt(lstrExchange), CLng(ltoken), CInt(lstrMarket))
                         If Not irs Is Nothing Then
                             _objScriptCollection.Add(irs)
                         End If
@@ -455,13 +455,13 @@ Partial Public Class frmListTrades
                         If AppWorkSpace IsNot Nothing AndAlso AppWorkSpace.Visibility = System.Windows.Visibility.Visible Then
                             AppWorkSpace.Focus()
                         Else
-                            If frm_ParentForm.ActiveMdiChild IsNot Nothing AndAlso frm_ParentForm.ActiveMdiChild.Visible AndAlso frm_ParentForm.ActiveMdiChild.Handle <> IntPtr.Zero Then
-                                SetParent(CType(frm_ParentForm.ActiveMdiChild.Handle.ToInt64, IntPtr))
-                                If frm_ParentForm.ActiveMdiChild.Name = FormName.MultiLegMW Then
-                                    CType(frm_ParentForm.ActiveMdiChild, frmMultiLegMW).mainWindow.objMKtWatchVM.dataGrid.Focus()
+                            If gfrmMDIMain.ActiveMdiChild IsNot Nothing AndAlso gfrmMDIMain.ActiveMdiChild.Visible AndAlso gfrmMDIMain.ActiveMdiChild.Handle <> IntPtr.Zero Then
+                                SetFocus(CType(gfrmMDIMain.ActiveMdiChild.Handle.ToInt64, IntPtr))
+                                If gfrmMDIMain.ActiveMdiChild.Name = FormName.MultiLegMW Then
+                                    CType(gfrmMDIMain.ActiveMdiChild, frmMultiLegMW).mainWindow.objMKtWatchVM.dataGrid.Focus()
                                 End If
                             Else
-                                SetParent(frm_ParentForm.Handle)
+                                SetFocus(gfrmMDIMain.Handle)
                             End If
                         End If
                     End If
@@ -478,12 +478,12 @@ Partial Public Class frmListTrades
                 CloseMinimizedScreen(True)
             ElseIf m.KeyCode = Keys.F5 Then
                 ' TO DISPLAY F5 SCREEN
-                SetDefaultFilterValues(dockmanger, _blnFindTrades)
+                큕.퀭.큕(dockmanger, _blnFindTrades)
                 ' If _blnFindTrades is set after SetDefaultFilterValues, focus goes to the
                 ' exchange filter; otherwise the form is reactivated. F5 never reaches
                 ' CallKeyMappedFunction.
                 If _blnFindTrades Then
-                    ctlFilter.setFocusOnExchange()
+                    mLeftPnlCtrl.setFocusOnExchange()
                 Else
                     Me.Activate()
                 End If
@@ -494,22 +494,22 @@ Partial Public Class frmListTrades
                 ' ItemsChanged is subscribed when filtering turns on and removed when it turns
                 ' off. Status text and totals therefore update only while filtering, and this
                 ' toggle never attaches the handler twice.
-                lstFilters.BeginUpdate()
-                If Not CType(lstFilters, ObjectListView).Filtered Then
-                    CType(lstFilters, ObjectListView).Filtered = True
-                    CType(lstFilters, ObjectListView).setTimeOut = MAXIMUM_SELECTED_ITEM_COUNT
-                    AddHandler CType(lstFilters, ObjectListView).ItemsChanged, AddressOf frmListTrades_ItemsChanged
+                lstOrders.BeginUpdate()
+                If Not CType(lstOrders, ObjectListView).Filtered Then
+                    CType(lstOrders, ObjectListView).Filtered = True
+                    CType(lstOrders, ObjectListView).setTimeOut = MAXIMUM_SELECTED_ITEM_COUNT
+                    AddHandler CType(lstOrders, ObjectListView).ItemsChanged, AddressOf frmListTrades_ItemsChanged
                 Else
-                    CType(lstFilters, ObjectListView).Filtered = False
-                    CType(lstFilters, ObjectListView).setTimeOut = MAXIMUM_SELECTED_ITEM_COUNT
-                    RemoveHandler CType(lstFilters, ObjectListView).ItemsChanged, AddressOf frmListTrades_ItemsChanged
+                    CType(lstOrders, ObjectListView).Filtered = False
+                    CType(lstOrders, ObjectListView).setTimeOut = MAXIMUM_SELECTED_ITEM_COUNT
+                    RemoveHandler CType(lstOrders, ObjectListView).ItemsChanged, AddressOf frmListTrades_ItemsChanged
                 End If
-                lstFilters.EndUpdate()
+                lstOrders.EndUpdate()
 
-                lstFilters.Invalidate(True)
+                lstOrders.Invalidate(True)
 
-                If CType(lstFilters, ObjectListView).Filtered Then
-                    SendMessage(CType(lstFilters, ObjectListView).handleForTab, 4631, 0, 0)
+                If CType(lstOrders, ObjectListView).Filtered Then
+                    SendMessage(CType(lstOrders, ObjectListView).handleForTab, 4631, 0, 0)
                 End If
             Else
 
@@ -518,7 +518,7 @@ Partial Public Class frmListTrades
                 If m.Alt AndAlso m.KeyCode = Keys.Menu Then
                 ElseIf Not m.Shift Then
 
-                    frm_ParentForm.CallKeyMappedFunction(m)
+                    gfrmMDIMain.CallKeyMappedFunction(m)
 
                 End If
 
@@ -536,7 +536,7 @@ Partial Public Class frmListTrades
     ''' <param name="m"></param>
     ''' <remarks></remarks>
     Private Sub frmListTrades_GotFocus(ByVal e As Object, ByVal m As System.EventArgs) Handles Me.GotFocus
-        lstFilters.Focus()
+        lstOrders.Focus()
     End Sub
 
     ''' <summary>
@@ -564,7 +564,7 @@ Partial Public Class frmListTrades
 
         sbarStatusStrip.Items.Add(sbarDate)
 
-        ctlFilter.ShowUserTypeSelection = False
+        mLeftPnlCtrl.ShowUserTypeSelection = False
     End Sub
 
     ''' <summary>
@@ -575,15 +575,15 @@ Partial Public Class frmListTrades
     ''' <param name="e"></param>
     ''' <remarks></remarks>
     Private Sub AutoFilterClicked(ByVal sender As Object, ByVal e As EventArgs)
-        CType(lstFilters, ObjectListView).ResetColumnFiltering()
+        CType(lstOrders, ObjectListView).ResetColumnFiltering()
         ' Filtered is flipped twice so it ends as it started, passing through a state change after
         ' the column filters are reset.
-        If CType(lstFilters, ObjectListView).Filtered Then
-            CType(lstFilters, ObjectListView).Filtered = False
-            CType(lstFilters, ObjectListView).Filtered = True
+        If CType(lstOrders, ObjectListView).Filtered Then
+            CType(lstOrders, ObjectListView).Filtered = False
+            CType(lstOrders, ObjectListView).Filtered = True
         Else
-            CType(lstFilters, ObjectListView).Filtered = True
-            CType(lstFilters, ObjectListView).Filtered = False
+            CType(lstOrders, ObjectListView).Filtered = True
+            CType(lstOrders, ObjectListView).Filtered = False
         End If
         Logger.WriteLog("ClearFilterclicked successfully in ListTrades")
     End Sub
@@ -598,7 +598,7 @@ Partial Public Class frmListTrades
     Private Sub frmListTrades_ItemsChanged(ByVal sender As Object, ByVal e As ItemsChangedEventArgs)
         ' Runs only while filtering is on and refreshes the status text and totals on each change
         ' of visible items.
-        SetStatusMessage()
+        ShowTotals(Nothing)
         SetTotalBuySellQty(Nothing)
     End Sub
 
@@ -614,7 +614,7 @@ Partial Public Class frmListTrades
         ' The default "0" takes this branch. It yields True only when buy/sell is "S" or SELECTED
         ' and the day is empty or SELECTED.
         If pstrListFilter <> "S" AndAlso pstrListFilter <> EMPTY_STRING Then
-            If Not (ctlFilter.SelectedBuySell = "S" OrElse ctlFilter.SelectedBuySell = SELECTED) OrElse (ctlFilter.SelectDay <> EMPTY_STRING AndAlso ctlFilter.SelectDay <> SELECTED) Then
+            If Not (mLeftPnlCtrl.SelectedBuySell = "S" OrElse mLeftPnlCtrl.SelectedBuySell = SELECTED) OrElse (mLeftPnlCtrl.SelectDay <> EMPTY_STRING AndAlso mLeftPnlCtrl.SelectDay <> SELECTED) Then
 
                 Return False
             Else
@@ -626,8 +626,8 @@ Partial Public Class frmListTrades
 
             ' For "S" or an empty filter, every instrument field must also be empty or SELECTED
             ' before the buy/sell and day rules apply.
-            If (ctlFilter.SelectedInstrumentName = EMPTY_STRING OrElse ctlFilter.SelectedInstrumentName = SELECTED) AndAlso (ctlFilter.SelectedSeries = EMPTY_STRING OrElse ctlFilter.SelectedSeries = SELECTED) AndAlso (ctlFilter.SelectedSymbol = EMPTY_STRING OrElse ctlFilter.SelectedSymbol = SELECTED) AndAlso (ctlFilter.SelectedDisplayExpiryDate = EMPTY_STRING OrElse ctlFilter.SelectedDisplayExpiryDate = SELECTED) AndAlso (ctlFilter.SelectedStrikePrice = EMPTY_STRING OrElse ctlFilter.SelectedStrikePrice = SELECTED) AndAlso (ctlFilter.SelectedOptionType = EMPTY_STRING OrElse ctlFilter.SelectedOptionType = SELECTED) AndAlso (ctlFilter.SelectedBuySell = "S" OrElse ctlFilter.SelectedBuySell = SELECTED) Then
-                Return Not (ctlFilter.SelectDay <> EMPTY_STRING AndAlso ctlFilter.SelectDay <> SELECTED)
+            If (mLeftPnlCtrl.SelectedInstrumentName = EMPTY_STRING OrElse mLeftPnlCtrl.SelectedInstrumentName = SELECTED) AndAlso (mLeftPnlCtrl.SelectedSeries = EMPTY_STRING OrElse mLeftPnlCtrl.SelectedSeries = SELECTED) AndAlso (mLeftPnlCtrl.SelectedSymbol = EMPTY_STRING OrElse mLeftPnlCtrl.SelectedSymbol = SELECTED) AndAlso (mLeftPnlCtrl.SelectedDisplayExpiryDate = EMPTY_STRING OrElse mLeftPnlCtrl.SelectedDisplayExpiryDate = SELECTED) AndAlso (mLeftPnlCtrl.SelectedStrikePrice = EMPTY_STRING OrElse mLeftPnlCtrl.SelectedStrikePrice = SELECTED) AndAlso (mLeftPnlCtrl.SelectedOptionType = EMPTY_STRING OrElse mLeftPnlCtrl.SelectedOptionType = SELECTED) AndAlso (mLeftPnlCtrl.SelectedBuySell = "S" OrElse mLeftPnlCtrl.SelectedBuySell = SELECTED) Then
+                Return Not (mLeftPnlCtrl.SelectDay <> EMPTY_STRING AndAlso mLeftPnlCtrl.SelectDay <> SELECTED)
 
             Else
 
@@ -650,7 +650,7 @@ Partial Public Class frmListTrades
     Public Function SetLastTime(Optional ByVal str As String = EMPTY_STRING, Optional ByVal str1 As String = EMPTY_STRING) As Boolean
         ' Both arguments are ignored: the parent always receives empty strings, and the result is
         ' always True.
-        frm_ParentForm.SetLastTime(EMPTY_STRING, EMPTY_STRING)
+        gfrmMDIMain.SetLastTime(EMPTY_STRING, EMPTY_STRING)
         Return True
     End Function
 

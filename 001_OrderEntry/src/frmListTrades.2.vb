@@ -69,14 +69,14 @@ Partial Public Class frmListTrades
 
     Public WriteOnly Property SetSymbol() As String
         Set(ByVal value As String)
-            ContractSelector.SelectedSymbol = value
+            mLeftPnlCtrl.SelectedSymbol = value
             ContractSelector.ShowSymbol = True
         End Set
     End Property
 
     Public ReadOnly Property GetSymbol() As String
         Get
-            Return ContractSelector.SelectedSymbol
+            Return mLeftPnlCtrl.SelectedSymbol
         End Get
     End Property
 
@@ -89,14 +89,14 @@ Partial Public Class frmListTrades
 
     Public WriteOnly Property SetInstrumentName() As String
         Set(ByVal value As String)
-            ContractSelector.SelectedInstrumentName = value
+            mLeftPnlCtrl.SelectedInstrumentName = value
             ContractSelector.ShowInstrumentType = True
         End Set
     End Property
 
     Public ReadOnly Property GetInstrumentName() As String
         Get
-            Return ContractSelector.SelectedInstrumentName
+            Return mLeftPnlCtrl.SelectedInstrumentName
         End Get
     End Property
 
@@ -105,27 +105,27 @@ Partial Public Class frmListTrades
     ''' </summary>
     Public WriteOnly Property SetExchange() As String
         Set(ByVal value As String)
-            ContractSelector.SelectedExchangeId = GetExchangeId(value)
-            ContractSelector.selectedExchange = value
+            mLeftPnlCtrl.SelectedExchangeId = gobjUtilityEMS.GetExchangeId(value)
+            mLeftPnlCtrl.selectedExchange = value
             ContractSelector.ShowExchange = True
         End Set
     End Property
 
     Public ReadOnly Property GetExchange() As String
         Get
-            Return ContractSelector.selectedExchange
+            Return mLeftPnlCtrl.selectedExchange
         End Get
     End Property
 
     Public WriteOnly Property SetExpiry() As String
         Set(ByVal value As String)
-            ContractSelector.SelectedDisplayExpiryDate = value
+            mLeftPnlCtrl.SelectedDisplayExpiryDate = value
         End Set
     End Property
 
     Public ReadOnly Property GetExpiry() As String
         Get
-            Return ContractSelector.SelectedDisplayExpiryDate
+            Return mLeftPnlCtrl.SelectedDisplayExpiryDate
         End Get
     End Property
 
@@ -136,7 +136,7 @@ Partial Public Class frmListTrades
     ''' </summary>
     Private Sub RefreshForm()
         If IsOnline OrElse IsBhavCopyMode Then
-            FindTrade(False, True, gEmptyString, gEmptyString, gEmptyString, gEmptyString, gEmptyString, Nothing)
+            FindTrade(False, True, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, Nothing)
         Else
             GetAllTrades()
         End If
@@ -147,7 +147,7 @@ Partial Public Class frmListTrades
     ''' whatever GetColumnIndex returns for an unknown name.
     ''' </summary>
     Private Sub GetAllTrades()
-        Dim objlistview As InheritedVirtualListfast = GetListView()
+        Dim objlistview As InheritedVirtualListfast = lstOrders
         p_intExchange = objlistview.GetColumnIndex(FIELDEXCHANGEID)
         p_intPOA = objlistview.GetColumnIndex(FIELDPOA)
         p_intSeries = objlistview.GetColumnIndex(FIELDSERIES)
@@ -166,11 +166,11 @@ Partial Public Class frmListTrades
         p_intChangeInOi = objlistview.GetColumnIndex(FIELDCHANGEINOI)
         ' The total value and total quantity positions are found through the key map's
         ' ActualColumnName rather than a fixed field name.
-        p_intTotalValue = CShort(objlistview.GetColumnIndex(CType(MyBase.GetValue(KeyMaps.KeyMapConstants.TOTALVALUE, gEmptyString), KeyMaps.FormColumnMap).ActualColumnName))
-        p_intTotalAmount = CShort(objlistview.GetColumnIndex(CType(MyBase.GetValue(KeyMaps.KeyMapConstants.TOTALQTY, gEmptyString), KeyMaps.FormColumnMap).ActualColumnName))
-        p_intProductType = CShort(GetListView.GetColumnIndex(FIELDPRODUCTTYPE))
-        p_intUserUniqueID = CShort(GetListView.GetColumnIndex(FIELDUSERUNIQUEID))
-        p_intKey = CShort(GetListView.GetColumnIndex(FIELDKEY))
+        p_intTotalValue = CShort(objlistview.GetColumnIndex(CType(MyBase.GetValue(KeyMaps.KeyMapConstants.TOTALVALUE, String.Empty), KeyMaps.FormColumnMap).ActualColumnName))
+        p_intTotalAmount = CShort(objlistview.GetColumnIndex(CType(MyBase.GetValue(KeyMaps.KeyMapConstants.TOTALQTY, String.Empty), KeyMaps.FormColumnMap).ActualColumnName))
+        p_intProductType = CShort(lstOrders.GetColumnIndex(FIELDPRODUCTTYPE))
+        p_intUserUniqueID = CShort(lstOrders.GetColumnIndex(FIELDUSERUNIQUEID))
+        p_intKey = CShort(lstOrders.GetColumnIndex(FIELDKEY))
         p_intOpenQty = CShort(objlistview.GetColumnIndex(FIELDOPENQTY))
         p_intClientType = CShort(objlistview.GetColumnIndex(FieldClientType))
         p_intInstName = CShort(objlistview.GetColumnIndex(FIELDINSTRNAME))
@@ -206,7 +206,7 @@ Partial Public Class frmListTrades
         objFilterParams.OrderNo = arrstrInputParams(5)
         objFilterParams.Segment = arrstrInputParams(6)
         objFilterParams.AccountType = arrstrInputParams(8)
-        objFilterParams.UserID = CStr(BOB.User.UserId)
+        objFilterParams.UserID = CStr(gobjUtilityLoginDetails.UserId)
         objFilterParams.LegRefNo = arrstrInputParams(9)
         objFilterParams.Symbol = arrstrInputParams(10)
         objFilterParams.StrikePrice = arrstrInputParams(11)
@@ -219,7 +219,7 @@ Partial Public Class frmListTrades
         objFilterParams.TradeNo = arrstrInputParams(17)
         objFilterParams.ColFunc = arrstrInputParams(18)
         objFilterParams.ControlCharacter = arrstrInputParams(19)
-        objFilterParams.SecurityDescriptor = BOB.key
+        objFilterParams.SecurityDescriptor = gobjUtilityLoginDetails.LoginKeyValue
 
         Return objFilterParams
     End Function
@@ -232,7 +232,7 @@ Partial Public Class frmListTrades
                 Try
                     InitializeConstants()
                     If pblnGetValuesFromControl = True Then
-                        SetInputParameter(gEmptyString, gEmptyString, gEmptyString, gEmptyString, gEmptyString)
+                        SetInputParameter(String.Empty, String.Empty, String.Empty, String.Empty, String.Empty)
                     End If
                     Dim strOutputString As String
                     If IsBhavCopyMode OrElse IsOnline Then
@@ -240,13 +240,13 @@ Partial Public Class frmListTrades
                         ' removed before it is added so that repeated setup cannot attach
                         ' RefreshForm twice.
                         If objScreenSql Is Nothing Then
-                            objScreenSql = New LocalDb.ScreenSQL(BOB.User.UserId, CInt(ScreenConstants.SCREEN_LIST_TRADES), LocalStore, LocalArchive)
+                            objScreenSql = New LocalDb.ScreenSQL(gobjUtilityLoginDetails.UserId, CInt(ScreenConstants.SCREEN_LIST_TRADES), LocalStore, LocalArchive)
                             AddHandler objScreenSql.GetDatabaseConnection, AddressOf GetDatabaseConnectionEventHandler
-                            RemoveHandler GetListView.ColumnResizePositionComplete, AddressOf RefreshForm
-                            AddHandler GetListView.ColumnResizePositionComplete, AddressOf RefreshForm
+                            RemoveHandler lstOrders.ColumnResizePositionComplete, AddressOf RefreshForm
+                            AddHandler lstOrders.ColumnResizePositionComplete, AddressOf RefreshForm
                             objScreenSql.NameLocationMap = p_objNameLocationMap
                         End If
-                        Dim strFilterText As String = GetFilterString(pstrTrdNum, pstrUsId, pstrExch, pstrToken, pstrTrdOrdNum)
+                        Dim strFilterText As String = BuildFilter(pstrTrdNum, pstrUsId, pstrExch, pstrToken, pstrTrdOrdNum)
                         objScreenSql.ProcessHeaderData(strFilterText, pobjRecordHelper)
                         strOutputString = objScreenSql.FullData
                     Else
@@ -274,20 +274,20 @@ Partial Public Class frmListTrades
                                     ' The order matters here. GetAllTrades reads column positions
                                     ' from the list view, so it must run after SetMessage has
                                     ' loaded the columns and before ShowListView.
-                                    Initialize()
-                                    GetListView.SetMessage(strOutputString)
+                                    InitializeConstants()
+                                    lstOrders.SetMessage(strOutputString)
                                     GetAllTrades()
-                                    ShowListView(Nothing)
+                                    ShowTotals(Nothing)
                                 End If
                             Else
                                 RefreshTrades(strOutputString, pobjRecordHelper)
                             End If
                         End If
                     Else
-                        Initialize()
-                        GetListView.SetMessage(strOutputString)
+                        InitializeConstants()
+                        lstOrders.SetMessage(strOutputString)
                         GetAllTrades()
-                        ShowListView(Nothing)
+                        ShowTotals(Nothing)
                     End If
                 Catch ex As Exception
                     ' Errors are logged and not rethrown, so a failed load leaves the previous
@@ -308,9 +308,9 @@ Partial Public Class frmListTrades
     Private Function GetTradeDataOffline(ByRef pobjRecordHelper As RecordSplitter.RecordHelper) As String
         Dim strOutFromZALRORO As String
         Dim objStringBuilderoffline As StringBuilder = New StringBuilder
-        Dim strHeader As String = GetListView.GetHeaderString()
+        Dim strHeader As String = lstOrders.GetHeaderString()
         If (strHeader Is Nothing) Then Return Nothing
-        Dim strColumnHeaders() As String = GetListView.GetColumnHeaders
+        Dim strColumnHeaders() As String = lstOrders.GetColumnHeaders
         If (strColumnHeaders Is Nothing OrElse strColumnHeaders Is Nothing) Then Return Nothing
         Dim intTmp As Integer
         Dim intColCount As Integer
@@ -326,13 +326,13 @@ Partial Public Class frmListTrades
             ' column shows field 0.
             intValue = CInt(p_objNameLocationMap(strColumnHeaders(intTmp).Trim.ToUpper()))
             If intValue = -1 Then
-                objStringBuilderoffline.Append(gEmptyString)
+                objStringBuilderoffline.Append(String.Empty)
             Else
                 ' Position 4 is rendered as a market string for every column except the segment
                 ' column. If that conversion fails, the cell stays empty.
                 If (intValue = 4 AndAlso strColumnHeaders(intTmp).Trim.ToUpper <> FIELDSEGMENT) Then
                     Try
-                        objStringBuilderoffline.Append(GetMarketString(New RecordSplitter.RecordHelper(pobjRecordHelper.GetActualData()).getField(0, intValue)))
+                        objStringBuilderoffline.Append(gobjUtilityEMS.GetMarketString(New RecordSplitter.RecordHelper(pobjRecordHelper.GetActualData()).getField(0, intValue)))
                     Catch
                     End Try
                 ElseIf strColumnHeaders(intTmp).Trim.ToUpper() = FIELDKEY.ToUpper() Then
@@ -342,7 +342,7 @@ Partial Public Class frmListTrades
                     objStringBuilderoffline.Append("|~|")
                     objStringBuilderoffline.Append(pobjRecordHelper.getField(0, 5))
                     objStringBuilderoffline.Append("|~|")
-                    objStringBuilderoffline.Append(GetExchangeId(pobjRecordHelper.getField(0, 3)))
+                    objStringBuilderoffline.Append(gobjUtilityEMS.GetExchangeId(pobjRecordHelper.getField(0, 3)))
                     objStringBuilderoffline.Append("|~|")
                     objStringBuilderoffline.Append(New RecordSplitter.RecordHelper(pobjRecordHelper.GetActualData()).getField(0, 4))
                     objStringBuilderoffline.Append("|~|")
@@ -383,14 +383,14 @@ Partial Public Class frmListTrades
     ''' </summary>
     Private Function RecordHelperForUpdate(ByRef pobjRecordHelper As RecordSplitter.RecordHelper) As Boolean
         Dim blnReturnVal As Boolean = True
-        Dim lstrExchange As String = gEmptyString
-        Dim lstrExchangeSegment As String = gEmptyString
-        Dim lstrMarket As String = gEmptyString
-        Dim lstrCurrentExchangeSegment As String = gEmptyString
+        Dim lstrExchange As String = String.Empty
+        Dim lstrExchangeSegment As String = String.Empty
+        Dim lstrMarket As String = String.Empty
+        Dim lstrCurrentExchangeSegment As String = String.Empty
         Try
             lstrCurrentExchangeSegment = pobjRecordHelper.getField(0, 3).Trim.ToUpper
 
-            lstrExchange = GetExchangeId(lstrCurrentExchangeSegment)
+            lstrExchange = gobjUtilityEMS.GetExchangeId(lstrCurrentExchangeSegment)
             lstrExchangeSegment = pobjRecordHelper.getField(0, 5).Trim
 
             ' A blank filter or FILTERALL matches every exchange. Otherwise field 3 of the record
@@ -431,13 +431,13 @@ Partial Public Class frmListTrades
             End If
             ' The market filter applies only when the trade's exchange id differs from the id of
             ' FILTERNSECD. For that exchange, arrstrFields(6) is ignored.
-            If lstrExchange <> GetExchangeId(FILTERNSECD) Then
-                Dim lstrSegmentId As String = GetSegmentId(pobjRecordHelper.getField(0, 4).Trim)
-                lstrMarket = CStr(GetMarketIDBasedOnSegmentNInstrumentName(lstrSegmentId, pobjRecordHelper.getField(0, 35).Trim))
+            If lstrExchange <> gobjUtilityEMS.GetExchangeId(FILTERNSECD) Then
+                Dim lstrSegmentId As String = gobjUtilityEMS.GetSegmentId(pobjRecordHelper.getField(0, 4).Trim)
+                lstrMarket = CStr(gobjUtilityEMS.GetMarketIDBasedOnSegmentNInstrumentName(lstrSegmentId, pobjRecordHelper.getField(0, 35).Trim))
 
                 If (arrstrFields(6) IsNot Nothing AndAlso arrstrFields(6).Trim.Length > 0) Then
                     If (UCase(arrstrFields(6)) <> FILTERALL) Then
-                        If GetMarketString(lstrMarket).Trim.ToUpper <> arrstrFields(6).Trim.ToUpper Then
+                        If gobjUtilityEMS.GetMarketString(lstrMarket).Trim.ToUpper <> arrstrFields(6).Trim.ToUpper Then
                             blnReturnVal = False
                         End If
                     End If

@@ -71,7 +71,7 @@ Partial Public Class frmListTrades
         Try
             ' 거래목록_계산 locks the same object again. SyncLock is reentrant on one thread, so the
             ' nested lock does not block.
-            SyncLock rvlListTradeBook
+            SyncLock lstOrders
 
                 contractResponse = New RecordSplitter.RecordHelper(e)
                 lvItem = Nothing
@@ -85,7 +85,7 @@ Partial Public Class frmListTrades
                     ' field makes CDbl throw, and the message is dropped.
                     If Not CDbl(contractResponse.getField(0, 0)) = 1 Then
 
-                        Me.거래목록_싱크()
+                        Me.RefreshTradesAsync()
 
                         If contractResponse.numberOfRecords >= 5 Then
 
@@ -98,7 +98,7 @@ Partial Public Class frmListTrades
                             ' 0 gives ATP and 1 gives ATS; any other value, or a script that is
                             ' not found, leaves Constants.ZERO.
                             If market = Constants.General.MKT_EQUITY Then
-                                sec = ScriptMaster.GetScript(CInt(ExchangeMaster.GetExchangeId(exch)), CLng(Instrum), CInt(ExchangeMaster.GetMarketId(market)))
+                                sec = gobjUtilityScript.GetScript(CInt(gobjUtilityEMS.GetExchangeId(exch)), CLng(Instrum), CInt(gobjUtilityEMS.GetMarketId(market)))
 
                                 If Not sec Is Nothing Then
 
@@ -127,11 +127,11 @@ Partial Public Class frmListTrades
 
                             ' An empty list takes the whole message through SetMessage instead of
                             ' inserting a single row.
-                            If rvlListTradeBook.FullListCount = 0 Then
+                            If lstOrders.FullListCount = 0 Then
                                 If contractResponse.numberOfRecords = 6 Then
-                                    rvlListTradeBook.SetMessage(contractResponse)
+                                    lstOrders.SetMessage(contractResponse)
 
-                                    거래목록_싱크()
+                                    RefreshTradesAsync()
                                     거래목록_계산()
 
                                     '------------------------InstantMargins----------------
@@ -152,30 +152,30 @@ Partial Public Class frmListTrades
                                         contractResponse.setField(6, colQuantity, contractResponse.getField(5, colQuantity))
                                         contractResponse.setField(6, colTradeValue, contractResponse.getField(5, colTradeValue))
 
-                                        rvlListTradeBook.SetMessage(contractResponse)
+                                        lstOrders.SetMessage(contractResponse)
                                         Infrastructure.Logger.WriteLog(Constants.ReqResp.ETO & contractResponse.GetActualData)
 
-                                        거래목록_싱크()
+                                        RefreshTradesAsync()
 
                                     End If
                                 Else
-                                    rvlListTradeBook.SetMessage(contractResponse)
+                                    lstOrders.SetMessage(contractResponse)
 
                                     Infrastructure.Logger.WriteLog(Constants.ReqResp.ETP & contractResponse.GetActualData)
-                                    거래목록_싱크()
+                                    RefreshTradesAsync()
                                     거래목록_계산()
 
                                 End If
 
                                 SetPendingTradeResponse(Nothing)
-                            ElseIf CType(rvlListTradeBook, VirtualObjectListView).GetItemCount = 1 AndAlso (rvlListTradeBook.GetItemAt(0, 0) Is Nothing OrElse rvlListTradeBook.GetItemAt(0, 0).Length = 0) Then
+                            ElseIf CType(lstOrders, VirtualObjectListView).GetItemCount = 1 AndAlso (lstOrders.GetItemAt(0, 0) Is Nothing OrElse lstOrders.GetItemAt(0, 0).Length = 0) Then
 
                                 If contractResponse.numberOfRecords = 6 Then
                                     ' SetMessage with the original response runs only when the
                                     ' list has no columns yet, so the column set exists before the
                                     ' rebuilt response is applied.
-                                    If CType(rvlListTradeBook, ObjectListView).Columns.Count = 0 Then
-                                        rvlListTradeBook.SetMessage(contractResponse)
+                                    If CType(lstOrders, ObjectListView).Columns.Count = 0 Then
+                                        lstOrders.SetMessage(contractResponse)
                                     End If
 
                                     contractResponse = New RecordSplitter.RecordHelper(e & Constants.ReqResp.FS & createImcomingString(contractResponse))
@@ -186,13 +186,13 @@ Partial Public Class frmListTrades
                                     contractResponse.setField(6, colQuantity, contractResponse.getField(5, colQuantity))
                                     contractResponse.setField(6, colTradeValue, contractResponse.getField(5, colTradeValue))
                                     '------------------------ InstantMargins--------------------------------------------
-                                    rvlListTradeBook.SetMessage(contractResponse)
-                                    거래목록_싱크()
+                                    lstOrders.SetMessage(contractResponse)
+                                    RefreshTradesAsync()
                                     거래목록_계산()
                                 Else
-                                    rvlListTradeBook.SetMessage(contractResponse)
+                                    lstOrders.SetMessage(contractResponse)
 
-                                    거래목록_싱크()
+                                    RefreshTradesAsync()
                                     거래목록_계산()
                                 End If
 
@@ -214,7 +214,7 @@ Partial Public Class frmListTrades
 
                                         ' CShort throws for a row index above 32767. The empty
                                         ' Catch below swallows it and the trade is not inserted.
-                                        greatestNVinSearchRange = CShort(rvlListTradeBook.FindTextMatchInRange(sorder, 0, colOrderNumber, False))
+                                        greatestNVinSearchRange = CShort(lstOrders.FindTextMatchInRange(sorder, 0, colOrderNumber, False))
 
                                         ' If a row already carries this order number, no new row
                                         ' is added. Only an unmatched order number is inserted,
@@ -231,30 +231,30 @@ Partial Public Class frmListTrades
                                                 ' While the list is filtered, ItemsChanged is
                                                 ' detached so the insert does not fire it. It is
                                                 ' attached again after the insert.
-                                                If CType(rvlListTradeBook, ObjectListView).Filtered Then
-                                                    RemoveHandler CType(rvlListTradeBook, ObjectListView).ItemsChanged, AddressOf rvlListTradeBook_ItemsChanged
+                                                If CType(lstOrders, ObjectListView).Filtered Then
+                                                    RemoveHandler CType(lstOrders, ObjectListView).ItemsChanged, AddressOf frmListTrades_ItemsChanged
                                                 End If
-                                                If rvlListTradeBook.insertItem(contractResponse, 5, Nothing) Then
+                                                If lstOrders.insertItem(contractResponse, 5, Nothing) Then
 
                                                     If Not colSettlementType = -999 Then
                                                         ' Both insert paths write the settlement type to row
                                                         ' 0, which is where the new row is taken to sit.
-                                                        rvlListTradeBook.SetModifiedValueToRecord(sAtpPack, 0, colSettlementType, False, True)
+                                                        lstOrders.SetModifiedValueToRecord(sAtpPack, 0, colSettlementType, False, True)
                                                     End If
 
                                                     거래목록_계산(greatestNVinSearchRange, contractResponse)
 
-                                                    If CType(rvlListTradeBook, ListView).SelectedIndices.Count > 0 Then
-                                                        rvlListTradeBook.CheckSetNRemoveFocusNSelection(greatestNVinSearchRange, CType(rvlListTradeBook, ListView).SelectedIndices)
+                                                    If CType(lstOrders, ListView).SelectedIndices.Count > 0 Then
+                                                        lstOrders.CheckSetNRemoveFocusNSelection(greatestNVinSearchRange, CType(lstOrders, ListView).SelectedIndices)
 
                                                         ' The totals row is kept as the last row after every
                                                         ' insert.
-                                                        rvlListTradeBook.RowIndexOfTotals = CType(rvlListTradeBook, VirtualObjectListView).GetItemCount - 1
+                                                        lstOrders.RowIndexOfTotals = CType(lstOrders, VirtualObjectListView).GetItemCount - 1
                                                     End If
                                                 End If
 
-                                                If CType(rvlListTradeBook, ObjectListView).Filtered Then
-                                                    AddHandler CType(rvlListTradeBook, ObjectListView).ItemsChanged, AddressOf rvlListTradeBook_ItemsChanged
+                                                If CType(lstOrders, ObjectListView).Filtered Then
+                                                    AddHandler CType(lstOrders, ObjectListView).ItemsChanged, AddressOf frmListTrades_ItemsChanged
                                                 End If
 
                                             Catch ex As Exception
@@ -272,17 +272,17 @@ Partial Public Class frmListTrades
                                     ' every such trade is inserted.
                                     Try
 
-                                        If rvlListTradeBook.insertItem(contractResponse, 5, Nothing) Then
+                                        If lstOrders.insertItem(contractResponse, 5, Nothing) Then
 
                                             거래목록_계산(greatestNVinSearchRange, contractResponse)
                                             If Not colSettlementType = -999 Then
-                                                rvlListTradeBook.SetModifiedValueToRecord(sAtpPack, greatestNVinSearchRange, colSettlementType, False, True)
+                                                lstOrders.SetModifiedValueToRecord(sAtpPack, greatestNVinSearchRange, colSettlementType, False, True)
                                             End If
 
-                                            If CType(rvlListTradeBook, ListView).SelectedIndices.Count > 0 Then
-                                                rvlListTradeBook.CheckSetNRemoveFocusNSelection(greatestNVinSearchRange, CType(rvlListTradeBook, ListView).SelectedIndices)
+                                            If CType(lstOrders, ListView).SelectedIndices.Count > 0 Then
+                                                lstOrders.CheckSetNRemoveFocusNSelection(greatestNVinSearchRange, CType(lstOrders, ListView).SelectedIndices)
 
-                                                rvlListTradeBook.RowIndexOfTotals = CType(rvlListTradeBook, VirtualObjectListView).GetItemCount - 1
+                                                lstOrders.RowIndexOfTotals = CType(lstOrders, VirtualObjectListView).GetItemCount - 1
                                             End If
 
                                         End If
@@ -312,31 +312,31 @@ Partial Public Class frmListTrades
                     Dim trade_arr_len As Integer
                     Dim i As Integer
 
-                    msg_array = rvlListTradeBook.FindTextMatchsInRange(tradeNumber, 0, colTradeNumber, False)
+                    msg_array = lstOrders.FindTextMatchsInRange(tradeNumber, 0, colTradeNumber, False)
                     trade_arr_len = msg_array.Length - 1
 
                     ' Several rows can share a trade number. Only the first one whose scrip code
                     ' also matches is updated, and then the loop exits.
                     For i = 0 To trade_arr_len
 
-                        If scripCode = rvlListTradeBook.GetItemAt(msg_array(i), colScripCode) Then
+                        If scripCode = lstOrders.GetItemAt(msg_array(i), colScripCode) Then
                             If colModifyStatus <> 0 Then
                                 Try
                                     If responseRec.getField(0, 1) = Constants.StockConstants.TRADE_MODIFICATION_CONFIRMATION Then
-                                        rvlListTradeBook.SetModifiedValueToRecord(modCancStatus, msg_array(i), colModifyStatus, False, True)
+                                        lstOrders.SetModifiedValueToRecord(modCancStatus, msg_array(i), colModifyStatus, False, True)
                                     ElseIf responseRec.getField(0, 1) = Constants.StockConstants.TRADE_INTRADAY_TO_DELIVERY Then
-                                        rvlListTradeBook.SetModifiedValueToRecord(deliveryMarginDays, msg_array(i), colDeliveryMarginDays, False, True)
-                                        rvlListTradeBook.SetModifiedValueToRecord(initialmargins, msg_array(i), colInitialMargin, False, True)
+                                        lstOrders.SetModifiedValueToRecord(deliveryMarginDays, msg_array(i), colDeliveryMarginDays, False, True)
+                                        lstOrders.SetModifiedValueToRecord(initialmargins, msg_array(i), colInitialMargin, False, True)
                                     End If
 
                                     ' Field 2 is written to column 0 for both message types.
-                                    rvlListTradeBook.SetModifiedValueToRecord(qty, msg_array(i), 0, False, True)  ' **** Setting Trade price ****
+                                    lstOrders.SetModifiedValueToRecord(qty, msg_array(i), 0, False, True)  ' **** Setting Trade price ****
                                 Catch ex As Exception
 
                                 End Try
                                 ' Runs even when the updates above threw, so the row redraws with
                                 ' whatever values were set.
-                                rvlListTradeBook.RefreshRow(msg_array(i))
+                                lstOrders.RefreshRow(msg_array(i))
                                 Exit For
                             End If
                         End If
@@ -345,7 +345,7 @@ Partial Public Class frmListTrades
                     AdjustAvgPrcDecimal()
                 End If
 
-                CType(rvlListTradeBook, Control).Invalidate(True)
+                CType(lstOrders, Control).Invalidate(True)
                 Infrastructure.Logger.WriteLog(Constants.ReqResp.Ptp)
             End SyncLock
             Return
@@ -376,12 +376,12 @@ Partial Public Class frmListTrades
         Dim columnIndexTRADEPRICE As Short = -999
         Dim decimalCount As Integer = 2
 
-        columnIndexTRADEPRICE = CShort(rvlListTradeBook.GetColumnIndex(Constants.avgPRICE))
+        columnIndexTRADEPRICE = CShort(lstOrders.GetColumnIndex(Constants.avgPRICE))
 
-        For itemCount As Integer = 0 To CType(rvlListTradeBook, VirtualObjectListView).GetItemCount - 1
+        For itemCount As Integer = 0 To CType(lstOrders, VirtualObjectListView).GetItemCount - 1
 
-            With rvlListTradeBook
-                trade = CType(rvlListTradeBook, VirtualObjectListView).GetModelObject(itemCount)
+            With lstOrders
+                trade = CType(lstOrders, VirtualObjectListView).GetModelObject(itemCount)
 
                 ' With no market column, every row takes the non-currency price format.
                 If Not colMarket = -999 Then
@@ -393,7 +393,7 @@ Partial Public Class frmListTrades
                     ' Rerunning over rows that are already formatted works because IsNumeric and
                     ' CDbl accept the grouped text this method writes, such as "1,234.50".
                     If IsNumeric(stockTradeQuantity) Then
-                        Dim tradeQuantityText As String = mdlBasic.TruncateNumber(CDbl(stockTradeQuantity), 2)
+                        Dim tradeQuantityText As String = Math.Round(CDbl(stockTradeQuantity), 2)
                         ' gblnMiscFormat only switches digit grouping. 1234567.891 becomes
                         ' "1,234,567.89" with it and "1234567.89" without, using the current
                         ' culture's separators.
@@ -402,7 +402,7 @@ Partial Public Class frmListTrades
                         Else
                             tradeQuantityText = FormatNumber(tradeQuantityText, 2, TriState.True, TriState.UseDefault, TriState.False)
                         End If
-                        rvlListTradeBook.SetModifiedValueToRecord(tradeQuantityText, itemCount, colTradeValue, False, True)
+                        lstOrders.SetModifiedValueToRecord(tradeQuantityText, itemCount, colTradeValue, False, True)
                     End If
 
                 End If
@@ -418,7 +418,7 @@ Partial Public Class frmListTrades
                             checkQuantityValue = FormatNumber(checkQuantityValue, 0, TriState.True, TriState.UseDefault, TriState.False)
 
                         End If
-                        rvlListTradeBook.SetModifiedValueToRecord(checkQuantityValue, itemCount, colQuantity, False, True)  'Setting  Quantity
+                        lstOrders.SetModifiedValueToRecord(checkQuantityValue, itemCount, colQuantity, False, True)  'Setting  Quantity
                     End If
                 End If
                 If Not colMultiplier = -999 Then
@@ -427,7 +427,7 @@ Partial Public Class frmListTrades
                         ' CInt rounds halves to even, so 2.5 becomes 2. It throws for values
                         ' outside the Int32 range.
                         Dim dblTransId As Long = CInt(vtransDelimitter)
-                        rvlListTradeBook.SetModifiedValueToRecord(CStr(dblTransId), itemCount, colMultiplier, False, True)
+                        lstOrders.SetModifiedValueToRecord(CStr(dblTransId), itemCount, colMultiplier, False, True)
                     End If
                 End If
 
@@ -436,14 +436,14 @@ Partial Public Class frmListTrades
                         stockTradePrice = .GetValueOfObjectAt(trade, columnIndexTRADEPRICE).Trim
 
                         If IsNumeric(stockTradePrice) Then
-                            Dim tradePriceText As String = mdlBasic.TruncateNumber(CDbl(stockTradePrice), 4)
+                            Dim tradePriceText As String = Math.Round(CDbl(stockTradePrice), 4)
                             If gblnMiscFormat Then
                                 tradePriceText = FormatNumber(tradePriceText, 4, TriState.True, TriState.UseDefault, TriState.True)
                             Else
                                 tradePriceText = FormatNumber(tradePriceText, 4, TriState.True, TriState.UseDefault, TriState.False)
                             End If
 
-                            rvlListTradeBook.SetModifiedValueToRecord(tradePriceText, itemCount, columnIndexTRADEPRICE, False, True)  ' For Currency
+                            lstOrders.SetModifiedValueToRecord(tradePriceText, itemCount, columnIndexTRADEPRICE, False, True)  ' For Currency
 
                         End If
                     End If
@@ -453,7 +453,7 @@ Partial Public Class frmListTrades
                         stockTradePrice = .GetValueOfObjectAt(trade, columnIndexTRADEPRICE).Trim
 
                         If IsNumeric(stockTradePrice) Then
-                            Dim tradePriceText As String = mdlBasic.TruncateNumber(CDbl(stockTradePrice), decimalCount)
+                            Dim tradePriceText As String = Math.Round(CDbl(stockTradePrice), decimalCount)
 
                             If gblnMiscFormat Then
                                 tradePriceText = FormatNumber(tradePriceText, 2, TriState.True, TriState.UseDefault, TriState.True)
@@ -462,7 +462,7 @@ Partial Public Class frmListTrades
                                 tradePriceText = FormatNumber(tradePriceText, 2, TriState.True, TriState.UseDefault, TriState.False)
                             End If
 
-                            rvlListTradeBook.SetModifiedValueToRecord(tradePriceText, itemCount, columnIndexTRADEPRICE, False, True)
+                            lstOrders.SetModifiedValueToRecord(tradePriceText, itemCount, columnIndexTRADEPRICE, False, True)
 
                         End If
                     End If
@@ -473,9 +473,9 @@ Partial Public Class frmListTrades
 
         ' Clearing the virtual list cache makes it re-read the values just written. BeginUpdate
         ' and EndUpdate keep this to a single redraw.
-        CType(rvlListTradeBook, System.Windows.Forms.ListView).BeginUpdate()
-        CType(rvlListTradeBook, VirtualObjectListView).ClearCache()
-        CType(rvlListTradeBook, System.Windows.Forms.ListView).EndUpdate()
+        CType(lstOrders, System.Windows.Forms.ListView).BeginUpdate()
+        CType(lstOrders, VirtualObjectListView).ClearCache()
+        CType(lstOrders, System.Windows.Forms.ListView).EndUpdate()
 
         Return True
 
@@ -512,9 +512,9 @@ Partial Public Class frmListTrades
         Dim totQty As Integer
         Dim dblTotPrice As Double
 
-        SyncLock rvlListTradeBook
+        SyncLock lstOrders
             Try
-                listaddLvw = rvlListTradeBook
+                listaddLvw = lstOrders
 
                 Dim totalRowIndex As Integer = CType(listaddLvw, VirtualObjectListView).GetItemCount - 1
 
@@ -540,11 +540,11 @@ Partial Public Class frmListTrades
 
                 ' The totals row is touched only when the list includes one and the field is
                 ' numeric.
-                If CType(rvlListTradeBook, VirtualObjectListView).IsTotalIncluded AndAlso newQty.Trim.Length > 0 AndAlso IsNumeric(newQty) Then
+                If CType(lstOrders, VirtualObjectListView).IsTotalIncluded AndAlso newQty.Trim.Length > 0 AndAlso IsNumeric(newQty) Then
                     listaddLvw.SetModifiedValueToRecord(CStr(CInt(newQty) + tradeQuantity), totalRowIndex, colQuantity, True, True)                  'QUANTITY
                 End If
 
-                If CType(rvlListTradeBook, VirtualObjectListView).IsTotalIncluded AndAlso newQtyonTrd.Trim.Length > 0 AndAlso IsNumeric(newQtyonTrd) Then
+                If CType(lstOrders, VirtualObjectListView).IsTotalIncluded AndAlso newQtyonTrd.Trim.Length > 0 AndAlso IsNumeric(newQtyonTrd) Then
                     listaddLvw.SetModifiedValueToRecord(CStr(CDbl(newQtyonTrd) + tradeValue), totalRowIndex, colTradeValue, True, True)
                 End If
 
@@ -570,41 +570,41 @@ Partial Public Class frmListTrades
                     Qr_BuyPrice = String.Empty
                     Qr_BuyQtyOosp = String.Empty
 
-                    If qrBuyQun.Text.Trim.Length > 0 Then
+                    If sbarTotalBuy.Text.Trim.Length > 0 Then
                         ' The label text is the only store of the running buy quantity. Everything
                         ' after the first CTRL_COLON is parsed, so a label "X:150" yields "150".
                         ' With no colon, IndexOf gives -1 and the whole text is parsed. An empty
                         ' label is never written back, so the labels must hold a value before the
                         ' first trade.
-                        Qr_BuyQty = qrBuyQun.Text.Substring(qrBuyQun.Text.IndexOf(constForTXT.CTRL_COLON) + 1, qrBuyQun.Text.Length - 1 - qrBuyQun.Text.IndexOf(constForTXT.CTRL_COLON))
+                        Qr_BuyQty = sbarTotalBuy.Text.Substring(sbarTotalBuy.Text.IndexOf(constForTXT.CTRL_COLON) + 1, sbarTotalBuy.Text.Length - 1 - sbarTotalBuy.Text.IndexOf(constForTXT.CTRL_COLON))
                     End If
 
-                    If qrBuyPr.Text.Trim.Length > 0 Then
-                        Qr_BuyPrice = qrBuyPr.Text.Substring(qrBuyPr.Text.IndexOf(constForTXT.CTRL_COLON) + 1, qrBuyPr.Text.Length - 1 - qrBuyPr.Text.IndexOf(constForTXT.CTRL_COLON))
+                    If sbarTotalBuyValue.Text.Trim.Length > 0 Then
+                        Qr_BuyPrice = sbarTotalBuyValue.Text.Substring(sbarTotalBuyValue.Text.IndexOf(constForTXT.CTRL_COLON) + 1, sbarTotalBuyValue.Text.Length - 1 - sbarTotalBuyValue.Text.IndexOf(constForTXT.CTRL_COLON))
                     End If
 
-                    If qrBuyAvg.Text.Trim.Length > 0 Then
-                        Qr_BuyQtyOosp = qrBuyAvg.Text.Substring(qrBuyAvg.Text.IndexOf(constForTXT.CTRL_COLON) + 1, qrBuyAvg.Text.Length - 1 - qrBuyAvg.Text.IndexOf(constForTXT.CTRL_COLON))
+                    If sbpBuyAvgPrc.Text.Trim.Length > 0 Then
+                        Qr_BuyQtyOosp = sbpBuyAvgPrc.Text.Substring(sbpBuyAvgPrc.Text.IndexOf(constForTXT.CTRL_COLON) + 1, sbpBuyAvgPrc.Text.Length - 1 - sbpBuyAvgPrc.Text.IndexOf(constForTXT.CTRL_COLON))
                     End If
 
                     If Qr_BuyQty IsNot Nothing AndAlso Qr_BuyQty.Trim.Length > 0 Then
 
-                        qrBuyQun.Text = constForTXT.CTRL_BUY_QUANTITY
+                        sbarTotalBuy.Text = constForTXT.CTRL_BUY_QUANTITY
                         totQty = CInt(Qr_BuyQty) + tradeQuantity
-                        qrBuyQun.Text &= totQty
+                        sbarTotalBuy.Text &= totQty
 
                         ' Net quantity moves only when the quantity label held text. Buys add to
                         ' it and sells subtract.
                         dblNetQuantity = dblNetQuantity + tradeQuantity
-                        qrNetQun.Text = constForTXT.CTRL_NET_QUANTITY & dblNetQuantity
+                        sbarNetQty.Text = constForTXT.CTRL_NET_QUANTITY & dblNetQuantity
                     End If
 
                     If Qr_BuyPrice IsNot Nothing AndAlso Qr_BuyPrice.Trim.Length > 0 Then
-                        qrBuyPr.Text = constForTXT.CTRL_BUY_VALUE
+                        sbarTotalBuyValue.Text = constForTXT.CTRL_BUY_VALUE
                         ' dblTotPrice stays 0 when the value label is empty, and the average then
                         ' shows 0.
                         dblTotPrice = CDbl(Qr_BuyPrice) + tradeValue
-                        qrBuyPr.Text &= CDbl(Qr_BuyPrice) + tradeValue
+                        sbarTotalBuyValue.Text &= CDbl(Qr_BuyPrice) + tradeValue
                     End If
 
                     ' The average price divides total value by multiplier times quantity, not by
@@ -628,8 +628,8 @@ Partial Public Class frmListTrades
                         Else
                             calValue1 = CDbl(FormatNumber((dblTotPrice / lngTotalBuyQuantity), 2, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault))
                         End If
-                        qrBuyAvg.Text = constForTXT.CTRL_BUY_AVERAGEPRICE
-                        qrBuyAvg.Text &= calValue1
+                        sbpBuyAvgPrc.Text = constForTXT.CTRL_BUY_AVERAGEPRICE
+                        sbpBuyAvgPrc.Text &= calValue1
                     End If
 
                 Else
@@ -644,32 +644,32 @@ Partial Public Class frmListTrades
                     Qr_SellPrice = String.Empty
                     Qr_SellQtyOosp = String.Empty
 
-                    If qrSellQun.Text.Trim.Length > 0 Then
-                        Qr_SellQty = qrSellQun.Text.Substring(qrSellQun.Text.IndexOf(constForTXT.CTRL_COLON) + 1, qrSellQun.Text.Length - 1 - qrSellQun.Text.IndexOf(constForTXT.CTRL_COLON))
+                    If sbarTotalSell.Text.Trim.Length > 0 Then
+                        Qr_SellQty = sbarTotalSell.Text.Substring(sbarTotalSell.Text.IndexOf(constForTXT.CTRL_COLON) + 1, sbarTotalSell.Text.Length - 1 - sbarTotalSell.Text.IndexOf(constForTXT.CTRL_COLON))
                     End If
 
-                    If qrSellPr.Text.Trim.Length > 0 Then
-                        Qr_SellPrice = qrSellPr.Text.Substring(qrSellPr.Text.IndexOf(constForTXT.CTRL_COLON) + 1, qrSellPr.Text.Length - 1 - qrSellPr.Text.IndexOf(constForTXT.CTRL_COLON))
+                    If sbarTotalSellValue.Text.Trim.Length > 0 Then
+                        Qr_SellPrice = sbarTotalSellValue.Text.Substring(sbarTotalSellValue.Text.IndexOf(constForTXT.CTRL_COLON) + 1, sbarTotalSellValue.Text.Length - 1 - sbarTotalSellValue.Text.IndexOf(constForTXT.CTRL_COLON))
                     End If
 
-                    If qrSellAvg.Text.Trim.Length > 0 Then
-                        Qr_SellQtyOosp = qrSellAvg.Text.Substring(qrSellAvg.Text.IndexOf(constForTXT.CTRL_COLON) + 1, qrSellAvg.Text.Length - 1 - qrSellAvg.Text.IndexOf(constForTXT.CTRL_COLON))
+                    If sbpSellAvgPrc.Text.Trim.Length > 0 Then
+                        Qr_SellQtyOosp = sbpSellAvgPrc.Text.Substring(sbpSellAvgPrc.Text.IndexOf(constForTXT.CTRL_COLON) + 1, sbpSellAvgPrc.Text.Length - 1 - sbpSellAvgPrc.Text.IndexOf(constForTXT.CTRL_COLON))
                     End If
 
                     If Not Qr_SellQty Is Nothing AndAlso Qr_SellQty.Trim.Length > 0 Then
 
-                        qrSellQun.Text = constForTXT.CTRL_SELL_QUANTITY
+                        sbarTotalSell.Text = constForTXT.CTRL_SELL_QUANTITY
                         totQty = CInt(Qr_SellQty) + tradeQuantity
-                        qrSellQun.Text &= totQty
+                        sbarTotalSell.Text &= totQty
 
                         dblNetQuantity = dblNetQuantity - tradeQuantity
-                        qrNetQun.Text = constForTXT.CTRL_NET_QUANTITY & dblNetQuantity
+                        sbarNetQty.Text = constForTXT.CTRL_NET_QUANTITY & dblNetQuantity
                     End If
 
                     If Not Qr_SellPrice Is Nothing AndAlso Qr_SellPrice.Trim.Length > 0 Then
-                        qrSellPr.Text = constForTXT.CTRL_SELL_VALUE
+                        sbarTotalSellValue.Text = constForTXT.CTRL_SELL_VALUE
                         dblTotPrice = CDbl(Qr_SellPrice) + tradeValue
-                        qrSellPr.Text &= dblTotPrice
+                        sbarTotalSellValue.Text &= dblTotPrice
                     End If
 
                     ' Same rule as the buy side: multiplier times quantity, used as the divisor
@@ -690,15 +690,15 @@ Partial Public Class frmListTrades
                         Else
                             calValue1 = CDbl(FormatNumber((dblTotPrice / lngTotalSellQuantity), 2, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault))
                         End If
-                        qrSellAvg.Text = constForTXT.CTRL_SELL_AVERAGEPRICE
-                        qrSellAvg.Text &= calValue1
+                        sbpSellAvgPrc.Text = constForTXT.CTRL_SELL_AVERAGEPRICE
+                        sbpSellAvgPrc.Text &= calValue1
 
                     End If
                 End If
 
                 listaddLvw = Nothing
 
-                enableAndDisableControls()
+                EnableControls(True)
             Catch ex As Exception
                 Infrastructure.Logger.WriteLog(constForTXT.TOTALS & ex.Message)
             End Try

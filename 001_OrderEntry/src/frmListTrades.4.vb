@@ -172,13 +172,13 @@ Partial Public Class frmListTrades
                     Dim strDateTime As String
                     ' Only checked pickers add a bound. The time uses the current culture's long
                     ' time format.
-                    If dtpFromTime.Checked Then
-                        strDateTime = strTradeDate & "" & dtpFromTime.Value.ToLongTimeString()
+                    If dtpFromDateTime.Checked Then
+                        strDateTime = strTradeDate & "" & dtpFromDateTime.Value.ToLongTimeString()
                         If strFilter.Length > 0 Then strFilter.Append("")
                         strFilter.Append("").Append(Constants.TradeBean.f_TradeTime).Append("").Append(strDateTime).Append("")
                     End If
-                    If dtpToTime.Checked Then
-                        strDateTime = strTradeDate & "" & dtpToTime.Value.ToLongTimeString()
+                    If dtpToDateTime.Checked Then
+                        strDateTime = strTradeDate & "" & dtpToDateTime.Value.ToLongTimeString()
                         If strFilter.Length > 0 Then strFilter.Append("")
                         strFilter.Append("").Append(Constants.TradeBean.f_TradeTime).Append("").Append(strDateTime).Append("")
                     End If
@@ -208,7 +208,7 @@ Partial Public Class frmListTrades
     Private Sub OpenTradeConnection(ByRef pobjConnection As SqlConnection, ByVal pintIndex As Integer)
         If objTradeConnection Is Nothing OrElse Not (objTradeConnection.State = ConnectionState.Open) Then
             If objTradeConnection IsNot Nothing Then objTradeConnection = Nothing
-            ZALRORO.Trade.OpenTable(objTradeConnection, objUser.UserId, False)
+            ZALRORO.Trade.OpenTable(objTradeConnection, gobjUtilityLoginDetails.UserId, False)
         End If
         ' The caller gets the shared field itself. If it is closed, the next call reopens it.
         pobjConnection = objTradeConnection
@@ -220,7 +220,7 @@ Partial Public Class frmListTrades
             ' back.
             EnableControls(False)
             Dim objResponse As New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf RefreshForm)
-            SendHttpRequest(Constants.OrderConstants.URL_LIST_TRADE, strFilterFlags, strSenderCompIDs, False, objResponse, False, "")
+            GetDataFromServer(Constants.OrderConstants.URL_LIST_TRADE, strFilterFlags, strSenderCompIDs, False, objResponse, False, "")
             Return True
         Catch ex As Exception
             Infrastructure.Logger.WriteLog("" & ex.Message)
@@ -258,10 +258,10 @@ Partial Public Class frmListTrades
                         ' A positive first field in record 0 is an error code, and field 1 holds
                         ' its text. The list is then cleared and not filled.
                         If CInt(objMessage.getField(0, 0)) > 0 Then
-                            MessageBox.Show(objMessage.getField(0, 1), strMsgTitle, MessageBoxButtons.OK, MessageBoxIcon.Hand)
+                            MessageBox.Show(objMessage.getField(0, 1), gstrMyTitle, MessageBoxButtons.OK, MessageBoxIcon.Hand)
                             ClearRecords(objMessage)
                         Else
-                            Lvwtbl.SetMessage(objMessage)
+                            lstOrders.SetMessage(objMessage)
                             AdjustAvgPrcDecimal()
                             ApplyColumnFormats()
                             ' Column indexes are rebuilt after the new rows load, because
@@ -317,9 +317,9 @@ Partial Public Class frmListTrades
         fl_SizeToFit = False
         ' Fit-to-column wins when both flags are set.
         If fitToColumn Then
-            Lvwtbl.FitToColumnAll()
+            lstOrders.FitToColumnAll()
         ElseIf fitToHeader Then
-            Lvwtbl.FitToHeaderDataAll()
+            lstOrders.FitToHeaderDataAll()
         End If
 
         SizeColumnHeader()
@@ -327,27 +327,27 @@ Partial Public Class frmListTrades
 
     Private Sub SetEmptyControlText()
         sbarTotal.Text = ""
-        sbrBuyTotalQtySum.Text = ""
-        sbrSellTotalQtySum.Text = ""
+        sbarTotalBuy.Text = ""
+        sbarTotalSell.Text = ""
 
     End Sub
 
     Private Sub ShowTotals(ByVal pobjMessage As RecordHelper)
         ' An empty list still shows its count, but the buy and sell labels are blanked.
-        If Lvwtbl.GetItemCount() > 0 Then
-            sbarTotal.Text = "" & CStr(Lvwtbl.GetItemCount())
+        If lstOrders.GetItemCount() > 0 Then
+            sbarTotal.Text = "" & CStr(lstOrders.GetItemCount())
             UpdateSummary()
             SetTotalBuySellQty()
             ' Failing to select the first row does not stop the totals.
             Try
-                If Lvwtbl.Items.Count > 0 Then
-                    Lvwtbl.Items(0).Selected = True
-                    Lvwtbl.Items(0).EnsureVisible()
+                If lstOrders.Items.Count > 0 Then
+                    lstOrders.Items(0).Selected = True
+                    lstOrders.Items(0).EnsureVisible()
                 End If
             Catch ex As Exception
             End Try
         Else
-            sbarTotal.Text = "" & CStr(Lvwtbl.GetItemCount())
+            sbarTotal.Text = "" & CStr(lstOrders.GetItemCount())
             SetEmptyControlText()
         End If
     End Sub
@@ -370,32 +370,32 @@ Partial Public Class frmListTrades
         ' Off the UI thread, the work is posted to the list's thread and the caller polls until it
         ' has finished, so the totals are written before this returns.
         If InvokeRequired Then
-            objResult = Lvwtbl.BeginInvoke(New del_SetTotalBuySellQty(AddressOf SetTotalBuySellQty), New Object() {})
+            objResult = lstOrders.BeginInvoke(New del_SetTotalBuySellQty(AddressOf SetTotalBuySellQty), New Object() {})
             While Not objResult.IsCompleted
                 Thread.Sleep(5)
             End While
-            Lvwtbl.EndInvoke(objResult)
+            lstOrders.EndInvoke(objResult)
         Else
             strValue = Nothing
             strMultiplier = ""
             Try
-                strSegment = Lvwtbl.GetItemAt(0, intSegmentCol)
+                strSegment = lstOrders.GetItemAt(0, intSegmentCol)
                 ' Totals need both the side and quantity columns. -1 means SetColumnIndexes did
                 ' not find the column.
                 If intBuySellCol > -1 AndAlso intQtyCol > -1 Then
                     Dim dblTotal As Double
-                    For intRow As Integer = 0 To Lvwtbl.GetItemCount() - 1
-                        strQty = Lvwtbl.GetItemAt(intRow, intQtyCol)
-                        strMultiplier = Lvwtbl.GetItemAt(intRow, intMultiplierCol)
+                    For intRow As Integer = 0 To lstOrders.GetItemCount() - 1
+                        strQty = lstOrders.GetItemAt(intRow, intQtyCol)
+                        strMultiplier = lstOrders.GetItemAt(intRow, intMultiplierCol)
                         If String.IsNullOrEmpty(strMultiplier) OrElse strMultiplier = "" Then strMultiplier = ""
                         lngTotalBuyUnits = 0
                         lngTotalBuyUnits = 0
-                        strExchange = Lvwtbl.GetItemAt(intRow, intExchangeCol)
-                        strMarket = Lvwtbl.GetItemAt(intRow, intMarketCol)
+                        strExchange = lstOrders.GetItemAt(intRow, intExchangeCol)
+                        strMarket = lstOrders.GetItemAt(intRow, intMarketCol)
                         strMultiplier = CStr(GetMultiplier(strExchange, strMarket, strMultiplier))
-                        If intValueCol > -1 Then strValue = Lvwtbl.GetItemAt(intRow, intValueCol)
-                        If Not String.IsNullOrWhiteSpace(Lvwtbl.GetItemAt(intRow, intBuySellCol)) Then
-                            If Not Lvwtbl.GetItemAt(intRow, intBuySellCol).Trim().ToUpper() Is Nothing AndAlso Lvwtbl.GetItemAt(intRow, intBuySellCol).Trim().ToUpper() = "" Then
+                        If intValueCol > -1 Then strValue = lstOrders.GetItemAt(intRow, intValueCol)
+                        If Not String.IsNullOrWhiteSpace(lstOrders.GetItemAt(intRow, intBuySellCol)) Then
+                            If Not lstOrders.GetItemAt(intRow, intBuySellCol).Trim().ToUpper() Is Nothing AndAlso lstOrders.GetItemAt(intRow, intBuySellCol).Trim().ToUpper() = "" Then
                                 If Not strQty Is Nothing AndAlso strQty.Trim().Length > 0 AndAlso IsNumeric(strQty) Then
                                     lngBuyQty += CLng(strQty)
                                     ' Units are quantity times multiplier, summed per side, e.g. 2
@@ -404,7 +404,7 @@ Partial Public Class frmListTrades
                                     lngBuyUnits = CLng(lngBuyUnits + CLng(strQty) * CDbl(strMultiplier))
                                 End If
                                 If Not strValue Is Nothing AndAlso strValue.Trim().Length > 0 AndAlso IsNumeric(strValue) Then dblBuyValue += CDbl(strValue)
-                            ElseIf Lvwtbl.GetItemAt(intRow, intBuySellCol).Trim().ToUpper() = "" Then
+                            ElseIf lstOrders.GetItemAt(intRow, intBuySellCol).Trim().ToUpper() = "" Then
                                 If Not strQty Is Nothing AndAlso strQty.Trim().Length > 0 AndAlso IsNumeric(strQty) Then
                                     lngSellQty += CLng(strQty)
                                     lngSellUnits = CLng(lngSellUnits + CLng(strQty) * CDbl(strMultiplier))
@@ -413,20 +413,20 @@ Partial Public Class frmListTrades
                             End If
                         End If
                     Next
-                    sbrBuyQty.Text = ""
-                    sbrSellQty.Text = ""
-                    sbrBuyQty.Text &= CStr(lngBuyQty)
-                    sbrSellQty.Text &= CStr(lngSellQty)
-                    sbrBuyValue.Text = ""
-                    sbrSellValue.Text = ""
-                    sbrBuyValue.Text &= CStr(dblBuyValue)
-                    sbrSellValue.Text &= CStr(dblSellValue)
+                    sbarTotalBuy.Text = ""
+                    sbarTotalSell.Text = ""
+                    sbarTotalBuy.Text &= CStr(lngBuyQty)
+                    sbarTotalSell.Text &= CStr(lngSellQty)
+                    sbarTotalBuyValue.Text = ""
+                    sbarTotalSellValue.Text = ""
+                    sbarTotalBuyValue.Text &= CStr(dblBuyValue)
+                    sbarTotalSellValue.Text &= CStr(dblSellValue)
                     ' Net position is buy units minus sell units, e.g. 100 bought and 40 sold
                     ' shows 60. The same number is kept in holdingPayoutRatio.
-                    sbrNetValue.Text = "" & CStr(lngBuyUnits - lngSellUnits)
+                    sbpValue.Text = "" & CStr(lngBuyUnits - lngSellUnits)
                     holdingPayoutRatio = lngBuyUnits - lngSellUnits
-                    sbrBuyAvgPrice.Text = ""
-                    sbrSellAvgPrice.Text = ""
+                    sbpBuyAvgPrc.Text = ""
+                    sbpSellAvgPrc.Text = ""
                     ' The multiplier tested here is the last row's resolved value, and strSegment
                     ' comes from row 0, so one segment decides the decimal places for every
                     ' average.
@@ -435,58 +435,58 @@ Partial Public Class frmListTrades
                             If strSegment.Trim().Length > 0 AndAlso strSegment.ToUpper().IndexOf("") > 0 Then
                                 ' Average price is value over units, not over raw quantity, e.g.
                                 ' value 5000 over 100 units shows 50.0000.
-                                sbrBuyAvgPrice.Text &= FormatNumber(dblBuyValue / lngBuyUnits, 4)
+                                sbpBuyAvgPrc.Text &= FormatNumber(dblBuyValue / lngBuyUnits, 4)
                             ElseIf strSegment.Trim().Length > 0 AndAlso strSegment.ToUpper().IndexOf("") > 0 Then
-                                sbrBuyAvgPrice.Text &= FormatNumber(dblBuyValue / lngBuyUnits, 2)
+                                sbpBuyAvgPrc.Text &= FormatNumber(dblBuyValue / lngBuyUnits, 2)
                             Else
-                                sbrBuyAvgPrice.Text &= FormatNumber(dblBuyValue / lngBuyUnits, 2)
+                                sbpBuyAvgPrc.Text &= FormatNumber(dblBuyValue / lngBuyUnits, 2)
                             End If
                         Else
-                            sbrBuyAvgPrice.Text &= CStr(0)
+                            sbpBuyAvgPrc.Text &= CStr(0)
                         End If
                         If lngSellQty > 0 Then
                             If strSegment.Trim().Length > 0 AndAlso strSegment.ToUpper().IndexOf("") > 0 Then
-                                sbrSellAvgPrice.Text &= FormatNumber(dblSellValue / lngSellUnits, 4)
+                                sbpSellAvgPrc.Text &= FormatNumber(dblSellValue / lngSellUnits, 4)
                             ElseIf strSegment.Trim().Length > 0 AndAlso strSegment.ToUpper().IndexOf("") > 0 Then
-                                sbrSellAvgPrice.Text &= FormatNumber(dblSellValue / lngSellUnits, 2)
+                                sbpSellAvgPrc.Text &= FormatNumber(dblSellValue / lngSellUnits, 2)
                             Else
-                                sbrSellAvgPrice.Text &= FormatNumber(dblSellValue / lngSellUnits, 2)
+                                sbpSellAvgPrc.Text &= FormatNumber(dblSellValue / lngSellUnits, 2)
                             End If
                         Else
-                            sbrSellAvgPrice.Text &= CStr(0)
+                            sbpSellAvgPrc.Text &= CStr(0)
                         End If
                     Else
                         If lngBuyQty > 0 Then
                             If strSegment.Trim().Length > 0 AndAlso strSegment.ToUpper().IndexOf("") > 0 Then
                                 ' This path also divides by 1000 and keeps four decimals, e.g.
                                 ' value 12000 over 4 units shows 3.0000.
-                                sbrBuyAvgPrice.Text &= FormatNumber(dblBuyValue / lngBuyUnits / 1000, 4)
+                                sbpBuyAvgPrc.Text &= FormatNumber(dblBuyValue / lngBuyUnits / 1000, 4)
                             Else
-                                sbrBuyAvgPrice.Text &= FormatNumber(dblBuyValue / lngBuyUnits, 2)
+                                sbpBuyAvgPrc.Text &= FormatNumber(dblBuyValue / lngBuyUnits, 2)
                             End If
                         Else
-                            sbrBuyAvgPrice.Text &= CStr(0)
+                            sbpBuyAvgPrc.Text &= CStr(0)
                         End If
                         If lngSellQty > 0 Then
                             If strSegment.Trim().Length > 0 AndAlso strSegment.ToUpper().IndexOf("") > 0 Then
-                                sbrSellAvgPrice.Text &= FormatNumber(dblSellValue / lngSellUnits / 1000, 4)
+                                sbpSellAvgPrc.Text &= FormatNumber(dblSellValue / lngSellUnits / 1000, 4)
                             Else
-                                sbrSellAvgPrice.Text &= FormatNumber(dblSellValue / lngSellUnits, 2)
+                                sbpSellAvgPrc.Text &= FormatNumber(dblSellValue / lngSellUnits, 2)
                             End If
                         Else
-                            sbrSellAvgPrice.Text &= CStr(0)
+                            sbpSellAvgPrc.Text &= CStr(0)
                         End If
                     End If
                     lngTotalBuyUnits = lngBuyUnits
                     lngTotalSellUnits = lngSellUnits
-                    sbrBuyTotalQtySum.Text = "" & CStr(dblSellValue + dblBuyValue)
+                    sbarTotalBuy.Text = "" & CStr(dblSellValue + dblBuyValue)
                     ' Reads the buy value back from the label text just written. Together with the
                     ' sell value it replaces the grand total set above, e.g. buy 1500 plus sell
                     ' 500 gives 2000.
-                    If sbrBuyValue.Text.Trim().Length > 0 Then dblBuyTotal = CDbl(sbrBuyValue.Text.Substring(sbrBuyValue.Text.IndexOf("") + 1, sbrBuyValue.Text.Length - 1 - sbrBuyValue.Text.IndexOf("")))
-                    If sbrSellValue.Text.Trim().Length > 0 Then dblSellTotal = CDbl(sbrSellValue.Text.Substring(sbrSellValue.Text.IndexOf("") + 1, sbrSellValue.Text.Length - 1 - sbrSellValue.Text.IndexOf("")))
+                    If sbarTotalBuyValue.Text.Trim().Length > 0 Then dblBuyTotal = CDbl(sbarTotalBuyValue.Text.Substring(sbarTotalBuyValue.Text.IndexOf("") + 1, sbarTotalBuyValue.Text.Length - 1 - sbarTotalBuyValue.Text.IndexOf("")))
+                    If sbarTotalSellValue.Text.Trim().Length > 0 Then dblSellTotal = CDbl(sbarTotalSellValue.Text.Substring(sbarTotalSellValue.Text.IndexOf("") + 1, sbarTotalSellValue.Text.Length - 1 - sbarTotalSellValue.Text.IndexOf("")))
                     dblTotal = dblBuyTotal + dblSellTotal
-                    sbrBuyTotalQtySum.Text = "" & CStr(dblTotal)
+                    sbarTotalBuy.Text = "" & CStr(dblTotal)
                 End If
             Catch ex As Exception
                 Infrastructure.Logger.WriteLog("" & ex.Message)
@@ -507,7 +507,7 @@ Partial Public Class frmListTrades
 
     Private Function GetTotalQuantity() As Long
         Try
-            Dim objList As InheritedList.InheritedVirtualListfast = Lvwtbl
+            Dim objList As InheritedList.InheritedVirtualListfast = lstOrders
             Dim lngMultiplier As Long = 0
             Dim lngQty As Long = 0
             Dim dblTotal As Double = 0
@@ -535,6 +535,6 @@ Partial Public Class frmListTrades
     End Function
 
     Private Sub ClearRecords(ByVal p_objMessage As RecordHelper)
-        Lvwtbl.ClearObjects()
+        lstOrders.ClearObjects()
     End Sub
 End Class

@@ -43,14 +43,14 @@ Partial Public Class frmListTrades
                 ' In checkbox mode the checked rows are used, otherwise the highlighted selection.
                 Dim bIsCheckEnabled As Boolean = listview.CheckBoxes
                 If bIsCheckEnabled Then
-                    iNoOfSelectedRows = lstTradeList.CheckedItems.Count
-                    columnCollectionList = lstTradeList.CheckedItems
+                    iNoOfSelectedRows = lstOrders.CheckedItems.Count
+                    columnCollectionList = lstOrders.CheckedItems
                 Else
-                    iNoOfSelectedRows = lstTradeList.SelectedItems.Count
-                    columnCollectionList = lstTradeList.SelectedItems
+                    iNoOfSelectedRows = lstOrders.SelectedItems.Count
+                    columnCollectionList = lstOrders.SelectedItems
                 End If
                 If iNoOfSelectedRows = 0 Then
-                    MessageBox.Show(Me, DALNOTIXMsg.SELECT_ORDER_TO_MODIFY, MESSAGE_TITLE, Text, MessageBoxIcon.Information)
+                    MessageBox.Show(Me, DALNOTIXMsg.SELECT_ORDER_TO_MODIFY, gstrMyTitle, Text, MessageBoxIcon.Information)
                     Exit Sub
                 End If
                 ' -999 marks a column that is not in the current list layout.
@@ -71,19 +71,19 @@ Partial Public Class frmListTrades
                     ' These exits happen whatever the number of selected rows, including a single
                     ' row.
                     If ((sExchange = EX_ZALVITRO AndAlso ((sMarket = MKT_EGR OrElse sMarket = MKT_EQUITY OrElse sMarket = MKT_DERIVATIVE OrElse sMarket = MKT_CURRENCY OrElse sMarket = MKT_COMMODITIES)))) Then
-                        MessageBox.Show(Me, DALNOTIXMsg.MULTIPLE_TRADE_DELETION_NOT_ALLOWED, MESSAGE_TITLE, Text, MessageBoxIcon.Information)
+                        MessageBox.Show(Me, DALNOTIXMsg.MULTIPLE_TRADE_DELETION_NOT_ALLOWED, gstrMyTitle, Text, MessageBoxIcon.Information)
                         Exit Sub
                     End If
                     If ((sExchange = EX_ZALVITRO AndAlso sMarket = MKT_REPO)) Then
-                        MessageBox.Show(Me, DALNOTIXMsg.MULTIPLE_TRADE_DELETION_NOT_ALLOWED_REPO, MESSAGE_TITLE, Text, MessageBoxIcon.Information)
+                        MessageBox.Show(Me, DALNOTIXMsg.MULTIPLE_TRADE_DELETION_NOT_ALLOWED_REPO, gstrMyTitle, Text, MessageBoxIcon.Information)
                         Exit Sub
                     End If
                     If sExchange = EX_MCX Then
-                        MessageBox.Show(Me, DALNOTIXMsg.MULTIPLE_TRADE_MODIFICATION_NOT_ALLOWED_MCX, MESSAGE_TITLE, Text, MessageBoxIcon.Information)
+                        MessageBox.Show(Me, DALNOTIXMsg.MULTIPLE_TRADE_MODIFICATION_NOT_ALLOWED_MCX, gstrMyTitle, Text, MessageBoxIcon.Information)
                         Exit Sub
                     End If
                     If sExchange = EX_NCDEX Then
-                        MessageBox.Show(Me, DALNOTIXMsg.MULTIPLE_TRADE_MODIFICATION_NOT_ALLOWED_NCDEX, MESSAGE_TITLE, Text, MessageBoxIcon.Information)
+                        MessageBox.Show(Me, DALNOTIXMsg.MULTIPLE_TRADE_MODIFICATION_NOT_ALLOWED_NCDEX, gstrMyTitle, Text, MessageBoxIcon.Information)
                         Exit Sub
                     End If
                 End If
@@ -107,7 +107,7 @@ Partial Public Class frmListTrades
                         Dim sDERMkt As String = columnCollectionList.Item(0).GetItem(m_iSearchMarketColumn).Text.Trim
                         If sDERExch = EX_ZALVITRO AndAlso sDERMkt = MKT_SLB Then
                             If columnCollectionList.Item(0).GetItem(m_iNSEExchangeNameColumn).Text.Trim = NSE_EQUITY_EXCHANGENAME_ENUM Then
-                                CommonDialog.MyMessage.Show(EQUITY_EXCHANGE_NAME_NOT_ALLOWED, MESSAGE_TITLE, Me.Text, CustomDialogIcons.MB_ICONINFORMATION)
+                                CommonDialog.MyMessage.Show(EQUITY_EXCHANGE_NAME_NOT_ALLOWED, gstrMyTitle, Me.Text, CustomDialogIcons.MB_ICONINFORMATION)
                                 Exit Sub
                             End If
                         End If
@@ -115,7 +115,7 @@ Partial Public Class frmListTrades
                         For iRowIndex As Integer = 1 To columnCollectionList.Count - 1
                             If sDERExch = EX_ZALVITRO AndAlso sDERMkt = MKT_SLB Then
                                 If columnCollectionList.Item(iRowIndex).GetItem(m_iNSEExchangeNameColumn).Text.Trim = NSE_EQUITY_EXCHANGENAME_ENUM Then
-                                    CommonDialog.MyMessage.Show(EQUITY_EXCHANGE_NAME_NOT_ALLOWED, MESSAGE_TITLE, Me.Text, CustomDialogIcons.MB_ICONINFORMATION)
+                                    CommonDialog.MyMessage.Show(EQUITY_EXCHANGE_NAME_NOT_ALLOWED, gstrMyTitle, Me.Text, CustomDialogIcons.MB_ICONINFORMATION)
                                     Exit Sub
                                 End If
                             End If
@@ -130,7 +130,7 @@ Partial Public Class frmListTrades
                         Dim sMkt As String = columnCollectionList.Item(0).GetItem(m_iSearchMarketColumn).Text.Trim
                         If sExch = EX_ZALVITRO AndAlso sMkt = MKT_SLB Then
                             If columnCollectionList.Item(0).GetItem(m_iNSEExchangeNameColumn).Text.Trim = NSE_EQUITY_EXCHANGENAME_ENUM Then
-                                CommonDialog.MyMessage.Show(EQUITY_EXCHANGE_NAME_NOT_ALLOWED, MESSAGE_TITLE, Me.Text, CustomDialogIcons.MB_ICONINFORMATION)
+                                CommonDialog.MyMessage.Show(EQUITY_EXCHANGE_NAME_NOT_ALLOWED, gstrMyTitle, Me.Text, CustomDialogIcons.MB_ICONINFORMATION)
                                 Exit Sub
                             End If
                         End If
@@ -143,13 +143,13 @@ Partial Public Class frmListTrades
                     If String.IsNullOrEmpty(str) Then
                         frmModifyTrade.Show()
                     Else
-                        MessageBox.Show(Me, str, MESSAGE_TITLE, Text, MessageBoxIcon.Information)
+                        MessageBox.Show(Me, str, gstrMyTitle, Text, MessageBoxIcon.Information)
                     End If
                 Else
-                    MessageBox.Show(Me, DALNOTIXMsg.ALL_COLUMNS_NEEDED_IN_LIST_TRADE, MESSAGE_TITLE, Text, MessageBoxIcon.Information)
+                    MessageBox.Show(Me, DALNOTIXMsg.ALL_COLUMNS_NEEDED_IN_LIST_TRADE, gstrMyTitle, Text, MessageBoxIcon.Information)
                 End If
             Else
-                MessageBox.Show(Me, DALNOTIXMsg.MODIFY_ERROR_ADMIN_USER, MESSAGE_TITLE, Text, MessageBoxIcon.Information)
+                MessageBox.Show(Me, DALNOTIXMsg.MODIFY_ERROR_ADMIN_USER, gstrMyTitle, Text, MessageBoxIcon.Information)
             End If
 
         Catch ex As Exception
@@ -166,11 +166,11 @@ Partial Public Class frmListTrades
         Dim Fields(3) As String
         Dim FieldsValues(3) As String
         Fields(0) = f_Id 'field to be matched
-        FieldsValues(0) = m_userBean.UserId
-        response = SubmitRequestSync(UserConstants.SERVLET_GET_USER_DETAILS, Fields, FieldsValues, False, Nothing, False, "")
+        FieldsValues(0) = gobjUtilityLoginDetails.UserId
+        response = GetDataFromServer(UserConstants.SERVLET_GET_USER_DETAILS, Fields, FieldsValues, False, Nothing, False, "")
 
         Dim commaDelimitedData As RecordHelper = New RecordHelper(response)
-        If commaDelimitedData.getField(0, 0) = SUCCESS_FLAG Then
+        If commaDelimitedData.getField(0, 0) = Constants.General.SUCCESS_FLAG Then
             Dim sUserFlags As String = commaDelimitedData.getFieldByName(3, "userFlags")
             ' Empty, zero or negative flags never count as admin. The length test keeps CDbl from
             ' getting an empty string.
@@ -188,10 +188,10 @@ Partial Public Class frmListTrades
     End Function
 
     Public Sub CopyOrderNumerInClipBoard()
-        If lstTradeList.SelectedItems.Count > 0 Then
+        If lstOrders.SelectedItems.Count > 0 Then
             ' Also rejects the -999 absent-column marker.
             If m_iSearchOrderNumberColumn > -1 Then
-                Dim iOrderNumber As Long = lstTradeList.SelectedItems.Item(0).GetItem(m_iSearchOrderNumberColumn).Text
+                Dim iOrderNumber As Long = lstOrders.SelectedItems.Item(0).GetItem(m_iSearchOrderNumberColumn).Text
                 ' Going through Long drops leading zeros and spaces, so cell text "00123" is
                 ' copied as "123".
                 Dim iOrderNumberText As String = iOrderNumber
@@ -199,10 +199,10 @@ Partial Public Class frmListTrades
                     Clipboard.SetDataObject(iOrderNumberText)
                 End If
             Else
-                MessageBox.Show(Me, DALNOTIXMsg.MODIFY_ERROR_NO_COLUMN_SELECTED, MESSAGE_TITLE, "Modify Order", MessageBoxIcon.Information)
+                MessageBox.Show(Me, DALNOTIXMsg.MODIFY_ERROR_NO_COLUMN_SELECTED, gstrMyTitle, "Modify Order", MessageBoxIcon.Information)
             End If
         Else
-            MessageBox.Show(Me, DALNOTIXMsg.SELECT_ORDER_TO_MODIFY, MESSAGE_TITLE, "Modify Order", MessageBoxIcon.Information)
+            MessageBox.Show(Me, DALNOTIXMsg.SELECT_ORDER_TO_MODIFY, gstrMyTitle, "Modify Order", MessageBoxIcon.Information)
         End If
 
     End Sub
@@ -211,15 +211,15 @@ Partial Public Class frmListTrades
         Dim iTradeNumber As Integer = -1
         Dim iTradeNumberText As String
 
-        If lstTradeList.SelectedItems.Count > 0 Then
+        If lstOrders.SelectedItems.Count > 0 Then
             iTradeNumber = 0
             ' Always copies column 0 of the first selected row; no column check is made here.
-            iTradeNumberText = lstTradeList.SelectedItems.Item(0).GetItem(iTradeNumber).Text
+            iTradeNumberText = lstOrders.SelectedItems.Item(0).GetItem(iTradeNumber).Text
             If iTradeNumberText IsNot Nothing AndAlso iTradeNumberText.Trim.Length > 0 Then
                 Clipboard.SetDataObject(iTradeNumberText)
             End If
         Else
-            MessageBox.Show(Me, DALNOTIXMsg.SELECT_ORDER_TO_CANCEL, MESSAGE_TITLE, "Cancel/Modify Trade", MessageBoxIcon.Information)
+            MessageBox.Show(Me, DALNOTIXMsg.SELECT_ORDER_TO_CANCEL, gstrMyTitle, "Cancel/Modify Trade", MessageBoxIcon.Information)
         End If
     End Sub
 
@@ -237,13 +237,13 @@ Partial Public Class frmListTrades
             End While
             EndInvoke(th)
         Else
-            GetSearchCtrl.Enabled = bEnable
-            TradeControl.Enabled = bEnable
+            mLeftPnlCtrl.Enabled = bEnable
+            mLeftPnlCtrl.Enabled = bEnable
         End If
     End Sub
 
     Public Sub RefreshControls()
-        TradeEntryControl.RefreshControls()
+        mLeftPnlCtrl.RefreshControls()
     End Sub
 
 

@@ -33,53 +33,53 @@ Partial Public Class frmListTrades
     ''' runs the first search, then unchecks the time pickers.
     ''' </summary>
     Public Overloads Sub OpenTradeBook(ByVal pstrBackOfficeId As String, ByVal pstrExchangeId As String, ByVal pstrMarketId As String, ByVal pstrSegmentId As String, ByVal pstrToken As String, ByVal pstrSymbol As String, ByVal pstrSeries As String, ByVal pstrInstrumentType As String, ByVal pstrExpiryDate As String, ByVal pstrStrikePrice As String, ByVal pstrOptionType As String, ByVal pstrBuySellIndicator As String, ByVal pstrIntraDay As String, ByVal pstrGroup As String, ByVal pstrBookType As String, ByVal pstrAggregate As String, ByVal pstrStatus As String, ByVal pobjStartTime As Date, ByVal pobjEndTime As Date)
-        txtSearch.Text = fn.EMPTY_STRING
+        txtOrderId.Text = fn.EMPTY_STRING
         ' The group index selects the row of mStrBookType whose first column is sent as the book
         ' type on later searches.
-        cmbGroup.SelectedIndex = 0
+        cmbExchange.SelectedIndex = 0
 
         SetSymbol = pstrSymbol
         SetSeries = pstrSeries
 
         If pstrExchangeId = fn.NEGATIVE_ONE_STRING Then
-            IDirectoryAndFile.SelectedExchange = fn.EMPTY_STRING
+            mLeftPnlCtrl.SelectedExchange = fn.EMPTY_STRING
         Else
-            IDirectoryAndFile.SelectedExchange = DirectoryAndFile.CommonFunctions.GetExchangeString(pstrExchangeId)
+            mLeftPnlCtrl.SelectedExchange = gobjUtilityEMS.GetExchangeString(pstrExchangeId)
         End If
 
         If pstrMarketId = fn.NEGATIVE_ONE_STRING Then
-            IDirectoryAndFile.SelectedMarket = fn.EMPTY_STRING
+            mLeftPnlCtrl.SelectedMarket = fn.EMPTY_STRING
         Else
-            IDirectoryAndFile.SelectedMarket = DirectoryAndFile.CommonFunctions.GetMarketString(pstrMarketId)
+            mLeftPnlCtrl.SelectedMarket = gobjUtilityEMS.GetMarketString(pstrMarketId)
         End If
 
 
         If pstrSegmentId = fn.NEGATIVE_ONE_STRING Then
-            IDirectoryAndFile.SelectedSegment = fn.EMPTY_STRING
+            mLeftPnlCtrl.SelectedSegment = fn.EMPTY_STRING
         Else
-            IDirectoryAndFile.SelectedSegment = DirectoryAndFile.CommonFunctions.GetSegmentString(pstrSegmentId)
+            mLeftPnlCtrl.SelectedSegment = gobjUtilityEMS.GetSegmentString(pstrSegmentId)
         End If
 
-        IDirectoryAndFile.SelectedSymbol = pstrSymbol
-        IDirectoryAndFile.SelectedDisplayExpiryDate = fn.EMPTY_STRING
-        IDirectoryAndFile.SelectedDisplayStrikePrice = fn.EMPTY_STRING
-        IDirectoryAndFile.SelectedOptionType = fn.EMPTY_STRING
+        mLeftPnlCtrl.SelectedSymbol = pstrSymbol
+        mLeftPnlCtrl.SelectedDisplayExpiryDate = fn.EMPTY_STRING
+        mLeftPnlCtrl.SelectedDisplayStrikePrice = fn.EMPTY_STRING
+        mLeftPnlCtrl.SelectedOptionType = fn.EMPTY_STRING
 
         If pstrMarketId = Constants.General.MKT_REPO_VALUE Then
             If pstrExchangeId > 0 AndAlso pstrToken > 0 Then
-                Dim objBSEREPOContractBase As BSEREPOContract = CType(DirectoryAndFile.ContractStore.GetScript(CInt(pstrExchangeId), CLng(pstrToken), CInt(pstrMarketId)), BSEREPOContract)
+                Dim objBSEREPOContractBase As BSEREPOContract = CType(gobjUtilityScript.GetScript(CInt(pstrExchangeId), CLng(pstrToken), CInt(pstrMarketId)), BSEREPOContract)
 
 
                 If Not objBSEREPOContractBase Is Nothing Then
-                    IDirectoryAndFile.SelectedSymbol = fn.EMPTY_STRING
-                    IDirectoryAndFile.SelectedSecurityType = objBSEREPOContractBase.SecurityType
+                    mLeftPnlCtrl.SelectedSymbol = fn.EMPTY_STRING
+                    mLeftPnlCtrl.SelectedSecurityType = objBSEREPOContractBase.SecurityType
 
-                    IDirectoryAndFile.SelectedRepoSymbol = pstrSymbol
+                    mLeftPnlCtrl.SelectedRepoSymbol = pstrSymbol
 
-                    IDirectoryAndFile.SelectedSettlementType = objBSEREPOContractBase.SettlementType
-                    IDirectoryAndFile.SelectedRepoType = objBSEREPOContractBase.Transferable
-                    IDirectoryAndFile.SelectedRepoTenure = objBSEREPOContractBase.RepoTenure
-                    IDirectoryAndFile.SelectedMaturityDate = objBSEREPOContractBase.DisplayMaturityDate
+                    mLeftPnlCtrl.SelectedSettlementType = objBSEREPOContractBase.SettlementType
+                    mLeftPnlCtrl.SelectedRepoType = objBSEREPOContractBase.Transferable
+                    mLeftPnlCtrl.SelectedRepoTenure = objBSEREPOContractBase.RepoTenure
+                    mLeftPnlCtrl.SelectedMaturityDate = objBSEREPOContractBase.DisplayMaturityDate
                 End If
 
             End If
@@ -93,28 +93,28 @@ Partial Public Class frmListTrades
                     ' tokens above 70000000 under market 400, and the rest under the given market
                     ' id. For example, token 60000000 uses 200.
                     If pstrToken > 50000000 AndAlso pstrToken <= 70000000 Then
-                        objCB = CType(DirectoryAndFile.ContractStore.GetScript(CInt(pstrExchangeId), CLng(pstrToken), 200), ContractBase)
+                        objCB = CType(gobjUtilityScript.GetScript(CInt(pstrExchangeId), CLng(pstrToken), 200), ContractBase)
                     ElseIf pstrToken > 70000000 Then
-                        objCB = CType(DirectoryAndFile.ContractStore.GetScript(CInt(pstrExchangeId), CLng(pstrToken), 400), ContractBase)
+                        objCB = CType(gobjUtilityScript.GetScript(CInt(pstrExchangeId), CLng(pstrToken), 400), ContractBase)
                     Else
-                        objCB = CType(DirectoryAndFile.ContractStore.GetScript(CInt(pstrExchangeId), CLng(pstrToken), CInt(pstrMarketId)), ContractBase)
+                        objCB = CType(gobjUtilityScript.GetScript(CInt(pstrExchangeId), CLng(pstrToken), CInt(pstrMarketId)), ContractBase)
                     End If
 
                     If Not objCB Is Nothing Then
-                        IDirectoryAndFile.SelectedDisplayExpiryDate = objCB.DisplayExpiryDate
-                        IDirectoryAndFile.SelectedOptionType = objCB.OptionType
+                        mLeftPnlCtrl.SelectedDisplayExpiryDate = objCB.DisplayExpiryDate
+                        mLeftPnlCtrl.SelectedOptionType = objCB.OptionType
 
                         ' The strike price is copied only when it is neither the null-string
                         ' marker nor empty.
                         If Not objCB.DisplayStrikePrice = fn.NULL_STRING AndAlso Not objCB.DisplayStrikePrice = fn.EMPTY_STRING Then
-                            IDirectoryAndFile.SelectedDisplayStrikePrice = CStr(objCB.DisplayStrikePrice)
+                            mLeftPnlCtrl.SelectedDisplayStrikePrice = CStr(objCB.DisplayStrikePrice)
                         End If
                     End If
                 End If
             End If
         End If
 
-        IDirectoryAndFile.LoginDetails = DirectoryAndFile.LoginDetails
+        mLeftPnlCtrl.LoginDetails = gobjUtilityLoginDetails
 
         ' A blank account becomes empty. The display account then falls back to the login account
         ' prefix, while the member id passed to LoadBook stays empty.
@@ -122,45 +122,45 @@ Partial Public Class frmListTrades
             pstrBackOfficeId = fn.EMPTY_STRING
         End If
 
-        IDirectoryAndFile.SelectedAccount = pstrBackOfficeId
+        mLeftPnlCtrl.SelectedAccount = pstrBackOfficeId
 
         If pstrBackOfficeId.Trim.Length = 0 Then
             If LoginBackOfficeIdControl.BackOffice.AccountPrefix.Trim.Length > 0 Then
-                IDirectoryAndFile.SelectedAccount = LoginBackOfficeIdControl.BackOffice.AccountPrefix
+                mLeftPnlCtrl.SelectedAccount = LoginBackOfficeIdControl.BackOffice.AccountPrefix
             End If
         Else
-            pstrBackOfficeId = IDirectoryAndFile.SelectedAccount
+            pstrBackOfficeId = mLeftPnlCtrl.SelectedAccount
         End If
 
-        dtpToTime.Checked = True
-        dtpToTime.Value = pobjEndTime
+        dtpToDateTime.Checked = True
+        dtpToDateTime.Value = pobjEndTime
 
-        dtpFromTime.Checked = True
-        dtpFromTime.Value = pobjStartTime
+        dtpFromDateTime.Checked = True
+        dtpFromDateTime.Value = pobjStartTime
 
         ' For repo contracts, the repo fields go in the slots used elsewhere for series,
         ' instrument, expiry, strike and option type.
         If pstrMarketId = Constants.General.MKT_REPO_VALUE Then
-            LoadBook(pstrBackOfficeId, pstrExchangeId, pstrMarketId, pstrSegmentId, pstrToken, pstrSymbol, IDirectoryAndFile.SelectedSecurityType, IDirectoryAndFile.SelectedRepoType, IDirectoryAndFile.SelectedMaturityDate, IDirectoryAndFile.SelectedRepoTenure, IDirectoryAndFile.SelectedSettlementType, pstrBuySellIndicator, pstrIntraDay, pstrGroup, pstrBookType, pstrAggregate, pstrStatus, IDirectoryAndFile.SelectedRepoLongExpiryDate, Nothing, fn.EMPTY_STRING, pobjStartTime.ToString, pobjEndTime.ToString)
+            LoadBook(pstrBackOfficeId, pstrExchangeId, pstrMarketId, pstrSegmentId, pstrToken, pstrSymbol, mLeftPnlCtrl.SelectedSecurityType, mLeftPnlCtrl.SelectedRepoType, mLeftPnlCtrl.SelectedMaturityDate, mLeftPnlCtrl.SelectedRepoTenure, mLeftPnlCtrl.SelectedSettlementType, pstrBuySellIndicator, pstrIntraDay, pstrGroup, pstrBookType, pstrAggregate, pstrStatus, mLeftPnlCtrl.SelectedRepoLongExpiryDate, Nothing, fn.EMPTY_STRING, pobjStartTime.ToString, pobjEndTime.ToString)
         Else
-            LoadBook(pstrBackOfficeId, pstrExchangeId, pstrMarketId, pstrSegmentId, pstrToken, pstrSymbol, pstrSeries, pstrInstrumentType, IDirectoryAndFile.SelectedDisplayExpiryDate, IDirectoryAndFile.SelectedStrikePrice, IDirectoryAndFile.SelectedOptionType, pstrBuySellIndicator, pstrIntraDay, pstrGroup, pstrBookType, pstrAggregate, pstrStatus, IDirectoryAndFile.SelectedLongExpiryDate, Nothing, fn.EMPTY_STRING, pobjStartTime.ToString, pobjEndTime.ToString)
+            LoadBook(pstrBackOfficeId, pstrExchangeId, pstrMarketId, pstrSegmentId, pstrToken, pstrSymbol, pstrSeries, pstrInstrumentType, mLeftPnlCtrl.SelectedDisplayExpiryDate, mLeftPnlCtrl.SelectedStrikePrice, mLeftPnlCtrl.SelectedOptionType, pstrBuySellIndicator, pstrIntraDay, pstrGroup, pstrBookType, pstrAggregate, pstrStatus, mLeftPnlCtrl.SelectedLongExpiryDate, Nothing, fn.EMPTY_STRING, pobjStartTime.ToString, pobjEndTime.ToString)
         End If
         Me.Visible = True
         'Add in tile dictionary
-        If DirectoryAndFile.DicOpenedForm Is Nothing = False Then
+        If glstOpenForms Is Nothing = False Then
             ' The form is removed before adding, so it appears only once in the list.
-            If DirectoryAndFile.DicOpenedForm.Contains(Me) = True Then
-                DirectoryAndFile.DicOpenedForm.Remove(Me)
+            If glstOpenForms.Contains(Me) = True Then
+                glstOpenForms.Remove(Me)
             End If
-            DirectoryAndFile.DicOpenedForm.Add(Me)
+            glstOpenForms.Add(Me)
         End If
 
-        If DirectoryAndFile.DicOpenForm Is Nothing = False Then
+        If 큕.Globals.ghtOpenForms Is Nothing = False Then
             ' This replaces any earlier entry under this form name with the current instance.
-            If DirectoryAndFile.DicOpenForm.Contains(Me.Name) = True Then
-                DirectoryAndFile.DicOpenForm.Remove(Me.Name)
+            If 큕.Globals.ghtOpenForms.Contains(Me.Name) = True Then
+                큕.Globals.ghtOpenForms.Remove(Me.Name)
             End If
-            DirectoryAndFile.DicOpenForm.Add(Me.Name, Me)
+            큕.Globals.ghtOpenForms.Add(Me.Name, Me)
         End If
         ' Pending window messages, such as painting the now-visible form, are processed before the
         ' search runs.
@@ -169,9 +169,9 @@ Partial Public Class frmListTrades
 
         ' The pickers stay checked only for the first load and search. Later ApplySearchFilter
         ' calls then send empty times unless the user checks a picker again.
-        dtpToTime.Checked = False
+        dtpToDateTime.Checked = False
 
-        dtpFromTime.Checked = False
+        dtpFromDateTime.Checked = False
     End Sub
 
 #End Region
@@ -186,26 +186,26 @@ Partial Public Class frmListTrades
     ''' time bounds are sent only for checked pickers.
     ''' </summary>
     Private Sub ApplySearchFilter(Optional ByVal pstrSearchText As String = "", Optional ByVal pstrAccount As String = "", Optional ByVal pstrExchange As String = "", Optional ByVal pstrToken As String = "", Optional ByVal pstrSquareOff As String = "")
-        If IDirectoryAndFile.SelectedMarketId = Constants.General.MKT_REPO_VALUE Then
+        If mLeftPnlCtrl.SelectedMarketId = Constants.General.MKT_REPO_VALUE Then
             If pstrSearchText.Length > 0 Then
-                LoadBook(pstrAccount, pstrExchange, IDirectoryAndFile.SelectedMarketId, fn.EMPTY_STRING, pstrToken, IDirectoryAndFile.SelectedRepoSymbol, IDirectoryAndFile.SelectedSecurityType, IDirectoryAndFile.SelectedRepoType, IDirectoryAndFile.SelectedMaturityDate, IDirectoryAndFile.SelectedRepoTenure, IDirectoryAndFile.SelectedSettlementType, IDirectoryAndFile.SelectedBuySell, IDirectoryAndFile.SelectDay, IDirectoryAndFile.SelectedGroup, mStrBookType(cmbGroup.SelectedIndex, 0), IDirectoryAndFile.SelectedAggregate, Nothing, IDirectoryAndFile.SelectedRepoLongExpiryDate, pstrSquareOff, pstrSearchText.Trim, IIf(dtpFromTime.Checked, dtpFromTime.Value.ToLongTimeString, fn.EMPTY_STRING), IIf(dtpToTime.Checked, dtpToTime.Value.ToLongTimeString, fn.EMPTY_STRING))
+                LoadBook(pstrAccount, pstrExchange, mLeftPnlCtrl.SelectedMarketId, fn.EMPTY_STRING, pstrToken, mLeftPnlCtrl.SelectedRepoSymbol, mLeftPnlCtrl.SelectedSecurityType, mLeftPnlCtrl.SelectedRepoType, mLeftPnlCtrl.SelectedMaturityDate, mLeftPnlCtrl.SelectedRepoTenure, mLeftPnlCtrl.SelectedSettlementType, mLeftPnlCtrl.SelectedBuySell, mLeftPnlCtrl.SelectDay, mLeftPnlCtrl.SelectedGroup, mStrBookType(cmbExchange.SelectedIndex, 0), mLeftPnlCtrl.SelectedAggregate, Nothing, mLeftPnlCtrl.SelectedRepoLongExpiryDate, pstrSquareOff, pstrSearchText.Trim, IIf(dtpFromDateTime.Checked, dtpFromDateTime.Value.ToLongTimeString, fn.EMPTY_STRING), IIf(dtpToDateTime.Checked, dtpToDateTime.Value.ToLongTimeString, fn.EMPTY_STRING))
             Else
-                LoadBook(IDirectoryAndFile.SelectedAccount, IDirectoryAndFile.SelectedExchangeId, IDirectoryAndFile.SelectedMarketId, fn.EMPTY_STRING, fn.EMPTY_STRING, IDirectoryAndFile.SelectedRepoSymbol, IDirectoryAndFile.SelectedSecurityType, IDirectoryAndFile.SelectedRepoType, IDirectoryAndFile.SelectedMaturityDate, IDirectoryAndFile.SelectedRepoTenure, IDirectoryAndFile.SelectedSettlementType, IDirectoryAndFile.SelectedBuySell, IDirectoryAndFile.SelectDay, IDirectoryAndFile.SelectedGroup, mStrBookType(cmbGroup.SelectedIndex, 0), IDirectoryAndFile.SelectedAggregate, Nothing, IDirectoryAndFile.SelectedRepoLongExpiryDate, txtSearch.Text, fn.EMPTY_STRING, IIf(dtpFromTime.Checked, dtpFromTime.Value.ToLongTimeString, fn.EMPTY_STRING), IIf(dtpToTime.Checked, dtpToTime.Value.ToLongTimeString, fn.EMPTY_STRING))
+                LoadBook(mLeftPnlCtrl.SelectedAccount, mLeftPnlCtrl.SelectedExchangeId, mLeftPnlCtrl.SelectedMarketId, fn.EMPTY_STRING, fn.EMPTY_STRING, mLeftPnlCtrl.SelectedRepoSymbol, mLeftPnlCtrl.SelectedSecurityType, mLeftPnlCtrl.SelectedRepoType, mLeftPnlCtrl.SelectedMaturityDate, mLeftPnlCtrl.SelectedRepoTenure, mLeftPnlCtrl.SelectedSettlementType, mLeftPnlCtrl.SelectedBuySell, mLeftPnlCtrl.SelectDay, mLeftPnlCtrl.SelectedGroup, mStrBookType(cmbExchange.SelectedIndex, 0), mLeftPnlCtrl.SelectedAggregate, Nothing, mLeftPnlCtrl.SelectedRepoLongExpiryDate, txtOrderId.Text, fn.EMPTY_STRING, IIf(dtpFromDateTime.Checked, dtpFromDateTime.Value.ToLongTimeString, fn.EMPTY_STRING), IIf(dtpToDateTime.Checked, dtpToDateTime.Value.ToLongTimeString, fn.EMPTY_STRING))
             End If
         Else
             If pstrSearchText.Length > 0 Then
-                LoadBook(pstrAccount.Trim, pstrExchange.Trim, IDirectoryAndFile.SelectedMarketId, IDirectoryAndFile.SelectedSegmentId, pstrToken, IDirectoryAndFile.SelectedSymbol, IDirectoryAndFile.SelectedSeries, IDirectoryAndFile.SelectedInstrumentName, IDirectoryAndFile.SelectedDisplayExpiryDate, IDirectoryAndFile.SelectedStrikePrice, IDirectoryAndFile.SelectedOptionType, IDirectoryAndFile.SelectedBuySell, IDirectoryAndFile.SelectDay, IDirectoryAndFile.SelectedGroup, mStrBookType(cmbGroup.SelectedIndex, 0), IDirectoryAndFile.SelectedAggregate, Nothing, IDirectoryAndFile.SelectedLongExpiryDate, pstrSquareOff, pstrSearchText.Trim, IIf(dtpFromTime.Checked, dtpFromTime.Value.ToLongTimeString, fn.EMPTY_STRING), IIf(dtpToTime.Checked, dtpToTime.Value.ToLongTimeString, fn.EMPTY_STRING))
+                LoadBook(pstrAccount.Trim, pstrExchange.Trim, mLeftPnlCtrl.SelectedMarketId, mLeftPnlCtrl.SelectedSegmentId, pstrToken, mLeftPnlCtrl.SelectedSymbol, mLeftPnlCtrl.SelectedSeries, mLeftPnlCtrl.SelectedInstrumentName, mLeftPnlCtrl.SelectedDisplayExpiryDate, mLeftPnlCtrl.SelectedStrikePrice, mLeftPnlCtrl.SelectedOptionType, mLeftPnlCtrl.SelectedBuySell, mLeftPnlCtrl.SelectDay, mLeftPnlCtrl.SelectedGroup, mStrBookType(cmbExchange.SelectedIndex, 0), mLeftPnlCtrl.SelectedAggregate, Nothing, mLeftPnlCtrl.SelectedLongExpiryDate, pstrSquareOff, pstrSearchText.Trim, IIf(dtpFromDateTime.Checked, dtpFromDateTime.Value.ToLongTimeString, fn.EMPTY_STRING), IIf(dtpToDateTime.Checked, dtpToDateTime.Value.ToLongTimeString, fn.EMPTY_STRING))
             Else
                 ' The exchange name is stored as an id so later loads use the same exchange.
                 If pstrExchange <> fn.EMPTY_STRING Then
-                    IDirectoryAndFile.SelectedExchangeId = DirectoryAndFile.CommonFunctions.GetExchangeId(pstrExchange)
+                    mLeftPnlCtrl.SelectedExchangeId = gobjUtilityEMS.GetExchangeId(pstrExchange)
                 End If
-                LoadBook(IDirectoryAndFile.SelectedAccount, IDirectoryAndFile.SelectedExchangeId, IDirectoryAndFile.SelectedMarketId, IDirectoryAndFile.SelectedSegmentId, fn.EMPTY_STRING, IDirectoryAndFile.SelectedSymbol, IDirectoryAndFile.SelectedSeries, IDirectoryAndFile.SelectedInstrumentName, IDirectoryAndFile.SelectedDisplayExpiryDate, IDirectoryAndFile.SelectedStrikePrice, IDirectoryAndFile.SelectedOptionType, IDirectoryAndFile.SelectedBuySell, IDirectoryAndFile.SelectDay, IDirectoryAndFile.SelectedGroup, mStrBookType(cmbGroup.SelectedIndex, 0), IDirectoryAndFile.SelectedAggregate, Nothing, IDirectoryAndFile.SelectedLongExpiryDate, txtSearch.Text, fn.EMPTY_STRING, IIf(dtpFromTime.Checked, dtpFromTime.Value.ToLongTimeString, fn.EMPTY_STRING), IIf(dtpToTime.Checked, dtpToTime.Value.ToLongTimeString, fn.EMPTY_STRING))
+                LoadBook(mLeftPnlCtrl.SelectedAccount, mLeftPnlCtrl.SelectedExchangeId, mLeftPnlCtrl.SelectedMarketId, mLeftPnlCtrl.SelectedSegmentId, fn.EMPTY_STRING, mLeftPnlCtrl.SelectedSymbol, mLeftPnlCtrl.SelectedSeries, mLeftPnlCtrl.SelectedInstrumentName, mLeftPnlCtrl.SelectedDisplayExpiryDate, mLeftPnlCtrl.SelectedStrikePrice, mLeftPnlCtrl.SelectedOptionType, mLeftPnlCtrl.SelectedBuySell, mLeftPnlCtrl.SelectDay, mLeftPnlCtrl.SelectedGroup, mStrBookType(cmbExchange.SelectedIndex, 0), mLeftPnlCtrl.SelectedAggregate, Nothing, mLeftPnlCtrl.SelectedLongExpiryDate, txtOrderId.Text, fn.EMPTY_STRING, IIf(dtpFromDateTime.Checked, dtpFromDateTime.Value.ToLongTimeString, fn.EMPTY_STRING), IIf(dtpToDateTime.Checked, dtpToDateTime.Value.ToLongTimeString, fn.EMPTY_STRING))
             End If
         End If
         ' This replaces slot 7 as LoadBook left it, including the empty value LoadBook sets when
         ' mblnIsCheckedForTrader is true.
-        mstrArguments(7) = DirectoryAndFile.LoginDetails.UserId
+        mstrArguments(7) = gobjUtilityLoginDetails.UserId
     End Sub
 
     ''' <summary>
@@ -215,22 +215,22 @@ Partial Public Class frmListTrades
     ''' </summary>
     Private Sub LoadBook(ByVal strMemberId As String, ByVal strExchangeId As String, ByVal strMarketId As String, ByVal strSegmentId As String, ByVal strToken As String, ByVal strSymbol As String, ByVal strSeries As String, ByVal strInstrument As String, ByVal strExpiryDate As String, ByVal StrikePrice As String, ByVal strOptionType As String, ByVal BuySell As String, ByVal IntraDayTrd As String, ByVal Group As String, ByVal BookType As String, ByVal BookAggregate As String, ByVal strStatus As String, ByVal strLongExpiryDate As String, ByVal pstrIsSquareOff As String, ByVal txtSearchText As String, ByVal pstrStartTime As String, ByVal pstrEndTime As String)
         ' setting values for form global variables 
-        mstrHistoryArguments(0) = IDirectoryAndFile.selectedExchange
-        mstrHistoryArguments(1) = IDirectoryAndFile.SelectedAccount
+        mstrHistoryArguments(0) = mLeftPnlCtrl.selectedExchange
+        mstrHistoryArguments(1) = mLeftPnlCtrl.SelectedAccount
 
         If (strMarketId = Constants.General.MKT_REPO_VALUE) Then
-            mstrHistoryArguments(2) = IDirectoryAndFile.SelectedRepoSymbol
-            mstrHistoryArguments(3) = IDirectoryAndFile.SelectedMaturityDate
-            mstrHistoryArguments(4) = IDirectoryAndFile.SelectedRepoTenure
+            mstrHistoryArguments(2) = mLeftPnlCtrl.SelectedRepoSymbol
+            mstrHistoryArguments(3) = mLeftPnlCtrl.SelectedMaturityDate
+            mstrHistoryArguments(4) = mLeftPnlCtrl.SelectedRepoTenure
             mstrHistoryArguments(5) = fn.EMPTY_STRING
-            mstrHistoryArguments(6) = IDirectoryAndFile.selectedMarket
-            mstrHistoryArguments(7) = IDirectoryAndFile.SelectedSettlementType
+            mstrHistoryArguments(6) = mLeftPnlCtrl.selectedMarket
+            mstrHistoryArguments(7) = mLeftPnlCtrl.SelectedSettlementType
         Else
-            mstrHistoryArguments(2) = IDirectoryAndFile.SelectedSymbol
-            mstrHistoryArguments(3) = IDirectoryAndFile.SelectedDisplayExpiryDate
-            mstrHistoryArguments(4) = IDirectoryAndFile.SelectedDisplayStrikePrice
+            mstrHistoryArguments(2) = mLeftPnlCtrl.SelectedSymbol
+            mstrHistoryArguments(3) = mLeftPnlCtrl.SelectedDisplayExpiryDate
+            mstrHistoryArguments(4) = mLeftPnlCtrl.SelectedDisplayStrikePrice
 
-            If IDirectoryAndFile.selectedSegment = PublicFunctions.LangTable("Common", fn.CASH) Then
+            If mLeftPnlCtrl.selectedSegment = PublicFunctions.LangTable("Common", fn.CASH) Then
                 ' In VB string comparison this matches both Nothing and an empty string. If
                 ' IntraDayTrd matches none of the three cases, slot 5 keeps its earlier value.
                 If IntraDayTrd = Nothing Then
@@ -246,22 +246,22 @@ Partial Public Class frmListTrades
                 End If
 
             Else
-                mstrHistoryArguments(5) = IDirectoryAndFile.selectedSegment
+                mstrHistoryArguments(5) = mLeftPnlCtrl.selectedSegment
 
             End If
 
-            mstrHistoryArguments(6) = IDirectoryAndFile.selectedMarket
+            mstrHistoryArguments(6) = mLeftPnlCtrl.selectedMarket
 
-            If IDirectoryAndFile.SelectedOptionType = PublicFunctions.LangTable("Common", fn.PUT) Then
+            If mLeftPnlCtrl.SelectedOptionType = PublicFunctions.LangTable("Common", fn.PUT) Then
                 mstrHistoryArguments(7) = PublicFunctions.LangTable("Common", fn.PUTTXT)
 
-            ElseIf IDirectoryAndFile.SelectedOptionType = PublicFunctions.LangTable("Common", fn.CALL) Then
+            ElseIf mLeftPnlCtrl.SelectedOptionType = PublicFunctions.LangTable("Common", fn.CALL) Then
                 mstrHistoryArguments(7) = PublicFunctions.LangTable("Common", fn.CALLTXT)
             Else
-                mstrHistoryArguments(7) = IDirectoryAndFile.SelectedOptionType
+                mstrHistoryArguments(7) = mLeftPnlCtrl.SelectedOptionType
             End If
 
-            mstrHistoryArguments(8) = IDirectoryAndFile.SelectedSeries
+            mstrHistoryArguments(8) = mLeftPnlCtrl.SelectedSeries
 
         End If
 
@@ -318,22 +318,22 @@ Partial Public Class frmListTrades
         If mblnIsCheckedForTrader = True Then
             mstrArguments(7) = fn.EMPTY_STRING
         Else
-            mstrArguments(7) = DirectoryAndFile.LoginDetails.UserId
+            mstrArguments(7) = gobjUtilityLoginDetails.UserId
         End If
 
         ' Slot 8 holds the member filter. Entity and front-office users get their own id when they
         ' have no sub-users, otherwise the id looked up for the member. With no member given, only
         ' own-filtered employee users are narrowed to themselves.
-        If DirectoryAndFile.IsEntityUser OrElse DirectoryAndFile.IsFrontOfficeUser Then
+        If (CInt(gobjUtilityLoginDetails.UserType) = UserBean.USER_TYPE_EMPLOYEE) OrElse (CInt(gobjUtilityLoginDetails.UserType) = UserBean.USER_TYPE_ADMINISTRATOR) Then
             If Not strMemberId Is Nothing AndAlso strMemberId.Trim.Length > 0 Then
-                If DirectoryAndFile.LoginDetails.HasSubUsers = False Then
-                    mstrArguments(8) = DirectoryAndFile.LoginDetails.UserId
+                If gobjUtilityLoginDetails.HasSubUsers = False Then
+                    mstrArguments(8) = gobjUtilityLoginDetails.UserId
                 Else
                     mstrArguments(8) = ZALRORO.User.GetUserId(strMemberId)
                 End If
             Else
-                If Me.IsOwnFiltered AndAlso DirectoryAndFile.LoginDetails.UserType = UserBean.USER_TYPE_EMPLOYEE Then
-                    mstrArguments(8) = DirectoryAndFile.LoginDetails.UserId
+                If Me.IsOwnFiltered AndAlso gobjUtilityLoginDetails.UserType = UserBean.USER_TYPE_EMPLOYEE Then
+                    mstrArguments(8) = gobjUtilityLoginDetails.UserId
                 End If
             End If
         Else
@@ -343,8 +343,8 @@ Partial Public Class frmListTrades
                 End If
             Else
                 ' The OwnID marker is swapped for the login id of the signed-in user.
-                If Not strMemberId Is Nothing AndAlso strMemberId.Trim.Length > 0 AndAlso strMemberId = PublicFunctions.OwnID Then
-                    mstrArguments(8) = DirectoryAndFile.LoginDetails.UserLoginId
+                If Not strMemberId Is Nothing AndAlso strMemberId.Trim.Length > 0 AndAlso strMemberId = gobjUtilityLoginDetails.UserLoginId Then
+                    mstrArguments(8) = gobjUtilityLoginDetails.UserLoginId
                 Else
                     mstrArguments(8) = strMemberId
                 End If
@@ -370,10 +370,10 @@ Partial Public Class frmListTrades
 
         ' Both branches clear slot 21 and consume the trader flag. MaxID is reset to 0 when the
         ' flag was set, when all-schema is checked, or when the list columns changed.
-        If Not chkAllSchema.Checked AndAlso Not lstTrade.ColumnsChanged Then
+        If Not chkAllSchema.Checked AndAlso Not lstOrders.ColumnsChanged Then
             If mblnIsCheckedForTrader Then
                 mstrArguments(21) = fn.EMPTY_STRING
-                lstTrade.MaxID = 0
+                lstOrders.MaxID = 0
                 mblnIsCheckedForTrader = False
             Else
                 mstrArguments(21) = fn.EMPTY_STRING
@@ -386,7 +386,7 @@ Partial Public Class frmListTrades
                 mstrArguments(21) = fn.EMPTY_STRING
 
             End If
-            lstTrade.MaxID = 0
+            lstOrders.MaxID = 0
         End If
 
         ' PrevFilter is 2 for the own-trades view and 1 otherwise. The title follows the same
@@ -420,13 +420,13 @@ Partial Public Class frmListTrades
         Try
             Dim objColumnFIlter As FasTradeListview.OLVColumn
 
-            lstTrade.ResetColumnFiltering()
+            lstOrders.ResetColumnFiltering()
             ' Only index 2 is ever set. The other entries stay Nothing.
             Dim tmf(3) As TextMatchFilter
 
             ' Filtering has already been reset when this returns, so an empty list is left
             ' unfiltered.
-            If lstTrade.Columns.Count = 0 Then
+            If lstOrders.Columns.Count = 0 Then
                 Return
             End If
             If IsOwnFiltered Then
@@ -440,26 +440,26 @@ Partial Public Class frmListTrades
             Else
                 Me.MyText = PublicFunctions.LangTable("Tradebook", fn.LIST_TRADES_W)
             End If
-            If DirectoryAndFile.IsSearchOnEnterPressed = False Then
+            If mblnSearchOnEnterPressed = False Then
                 If IsOwnFiltered Then
-                    objColumnFIlter = CType(lstTrade.Columns(mintOrderByColumn), OLVColumn)
+                    objColumnFIlter = CType(lstOrders.Columns(mintOrderByColumn), OLVColumn)
                     Dim value As New ArrayList
                     value = New ArrayList
-                    value.Add(DirectoryAndFile.OwnID)
+                    value.Add(gobjUtilityLoginDetails.UserLoginId)
                     objColumnFIlter.ValuesChosenForFiltering = value
                     objColumnFIlter.Searchable = True
-                    tmf(2) = TextMatchFilter.Prefix(lstTrade, New String() {DirectoryAndFile.OwnID})
+                    tmf(2) = TextMatchFilter.Prefix(lstOrders, New String() {gobjUtilityLoginDetails.UserLoginId})
                 End If
             Else
                 ' With search-on-enter, the own filter applies only to normal back-office users.
-                If IsOwnFiltered AndAlso CDbl(DirectoryAndFile.LoginDetails.UserType) = UserBean.USER_TYPE_NORMAL AndAlso DirectoryAndFile.IsBackOfficeUser Then
-                    objColumnFIlter = CType(lstTrade.Columns(mintOrderByColumn), OLVColumn)
+                If IsOwnFiltered AndAlso CDbl(gobjUtilityLoginDetails.UserType) = UserBean.USER_TYPE_NORMAL AndAlso gobjUtilityLoginDetails.HasSubUsers Then
+                    objColumnFIlter = CType(lstOrders.Columns(mintOrderByColumn), OLVColumn)
                     Dim value As New ArrayList
                     value = New ArrayList
-                    value.Add(DirectoryAndFile.OwnID)
+                    value.Add(gobjUtilityLoginDetails.UserLoginId)
                     objColumnFIlter.ValuesChosenForFiltering = value
                     objColumnFIlter.Searchable = True
-                    tmf(2) = TextMatchFilter.Prefix(lstTrade, New String() {DirectoryAndFile.OwnID})
+                    tmf(2) = TextMatchFilter.Prefix(lstOrders, New String() {gobjUtilityLoginDetails.UserLoginId})
                 End If
             End If
 
@@ -468,11 +468,11 @@ Partial Public Class frmListTrades
             Else
                 PrevFilter = 1
             End If
-            lstTrade.FilterData(tmf)
+            lstOrders.FilterData(tmf)
             AddFilterData()
             Try
                 ' A failed sort is ignored so the filter already applied stays in effect.
-                lstTrade.Sort(CType(lstTrade.Columns(mintOrderSortStyle), FasTradeListview.OLVColumn), Windows.Forms.SortOrder.Descending)
+                lstOrders.Sort(CType(lstOrders.Columns(mintOrderSortStyle), FasTradeListview.OLVColumn), Windows.Forms.SortOrder.Descending)
 
 
             Catch ex As Exception
@@ -482,7 +482,7 @@ Partial Public Class frmListTrades
             ' form.
             If Not _blnErrorCheck Then
                 _blnErrorCheck = True
-                lstTrade.SaveColumnsettingsWithoutOpenForm()
+                lstOrders.SaveColumnsettingsWithoutOpenForm()
                 Logger.WriteLog(PublicFunctions.ListTradeErrorMsg)
             End If
         End Try

@@ -39,7 +39,7 @@ Partial Public Class frmListTrades
 
         ' With default checkbox values, the caller's contract filters are discarded. The back
         ' office id and instrument type still pass through.
-        If BO.setting.IsCheckBoxesDefaultValue Then
+        If mblnCheckBoxesDefaultValue Then
 
             pstrExchangeId = PARAMETER_NOTSET_INT
             pstrToken = PARAMETER_NOTSET_INT
@@ -73,16 +73,16 @@ Partial Public Class frmListTrades
             ' 70000000 is looked up with market 200, a token above 70000000 with 400, and any
             ' other token with pstrMarketId. For example, token 60000000 always uses 200.
             If pstrToken > 50000000 AndAlso pstrToken <= 70000000 Then
-                objScript = BO.setting.dxsCache.GetScript(pstrExchangeId, pstrToken, 200)
+                objScript = gobjUtilityScript.GetScript(pstrExchangeId, pstrToken, 200)
             ElseIf pstrToken > 70000000 Then
-                objScript = BO.setting.dxsCache.GetScript(pstrExchangeId, pstrToken, 400)
+                objScript = gobjUtilityScript.GetScript(pstrExchangeId, pstrToken, 400)
             Else
-                objScript = BO.setting.dxsCache.GetScript(pstrExchangeId, pstrToken, pstrMarketId)
+                objScript = gobjUtilityScript.GetScript(pstrExchangeId, pstrToken, pstrMarketId)
             End If
         End If
         Dim blnIsmktFilterCalled As Boolean
         blnIsmktFilterCalled = IsmktFilterCalled(objScript)
-        If MEP.SelectedLoginId <> PARAMETER_NOTSET_STR Then
+        If mLeftPnlCtrl.SelectedLoginId <> PARAMETER_NOTSET_STR Then
             blnIsmktFilterCalled = True
         End If
 
@@ -109,49 +109,49 @@ Partial Public Class frmListTrades
             SetSymbol = pstrSymbol
             SetSeries = pstrSeries
             If pstrExchangeId = PARAMETER_NOTSET_INT Then
-                MEP.selectedExchange = FILTER_PRODUCT_ALL
+                mLeftPnlCtrl.selectedExchange = FILTER_PRODUCT_ALL
             Else
-                MEP.selectedExchange = BO.setting.dxmgr.GetExchangeString(pstrExchangeId)
+                mLeftPnlCtrl.selectedExchange = gobjUtilityEMS.GetExchangeString(pstrExchangeId)
             End If
 
             If pstrMarketId = PARAMETER_NOTSET_INT Then
-                MEP.selectedMarket = FILTER_PRODUCT_ALL
+                mLeftPnlCtrl.selectedMarket = FILTER_PRODUCT_ALL
             Else
-                MEP.selectedMarket = BO.setting.dxmgr.GetMarketString(pstrMarketId)
+                mLeftPnlCtrl.selectedMarket = gobjUtilityEMS.GetMarketString(pstrMarketId)
             End If
 
             If pstrSegmentId = PARAMETER_NOTSET_INT Then
-                MEP.selectedSegment = FILTER_PRODUCT_ALL
+                mLeftPnlCtrl.selectedSegment = FILTER_PRODUCT_ALL
             Else
-                MEP.selectedSegment = BO.setting.dxmgr.GetSegmentString(pstrSegmentId)
+                mLeftPnlCtrl.selectedSegment = gobjUtilityEMS.GetSegmentString(pstrSegmentId)
             End If
 
             ' Leftover buy/sell, expiry, strike, option, account and product filters are cleared
             ' before the contract lookup fills in the ones it finds.
-            MEP.SelectedBuySell = PARAMETER_NOTSET_INT
-            MEP.SelectedSymbol = pstrSymbol
-            MEP.SelectedDisplayExpiryDate = PARAMETER_NOTSET_STR
-            MEP.SelectedDisplayStrikePrice = PARAMETER_NOTSET_STR
-            MEP.SelectedOptionType = PARAMETER_NOTSET_STR
+            mLeftPnlCtrl.SelectedBuySell = PARAMETER_NOTSET_INT
+            mLeftPnlCtrl.SelectedSymbol = pstrSymbol
+            mLeftPnlCtrl.SelectedDisplayExpiryDate = PARAMETER_NOTSET_STR
+            mLeftPnlCtrl.SelectedDisplayStrikePrice = PARAMETER_NOTSET_STR
+            mLeftPnlCtrl.SelectedOptionType = PARAMETER_NOTSET_STR
             CType(cmbAccount, TextBox).Text = PARAMETER_NOTSET_STR
 
             CType(cmbProduct, ComboBox).SelectedIndex = 0
-            MEP.SetProduct = FILTER_PRODUCT_ALL
+            mLeftPnlCtrl.SetProduct = FILTER_PRODUCT_ALL
             ' In a repo market the symbol filter is cleared and the symbol is carried as the repo
             ' symbol, together with the repo fields of the contract.
             If pstrMarketId = MKT_REPO_VALUE Then
                 If pstrExchangeId > 0 AndAlso pstrToken > 0 Then
-                    Dim objSecurity As BSEREPOContract = BO.setting.dxsCache.GetScript(pstrExchangeId, pstrToken, pstrMarketId)
+                    Dim objSecurity As BSEREPOContract = gobjUtilityScript.GetScript(pstrExchangeId, pstrToken, pstrMarketId)
                     If objSecurity IsNot Nothing Then
-                        MEP.SelectedSymbol = PARAMETER_NOTSET_STR
+                        mLeftPnlCtrl.SelectedSymbol = PARAMETER_NOTSET_STR
 
-                        MEP.SelectedSecurityType = objSecurity.SecurityType
+                        mLeftPnlCtrl.SelectedSecurityType = objSecurity.SecurityType
 
-                        MEP.SelectedRepoSymbol = pstrSymbol
-                        MEP.SelectedSettlementType = objSecurity.SettlementType
-                        MEP.SelectedRepoType = objSecurity.Transferable
-                        MEP.SelectedRepoTenure = objSecurity.RepoTenure
-                        MEP.SelectedMaturityDate = objSecurity.DisplayMaturityDate
+                        mLeftPnlCtrl.SelectedRepoSymbol = pstrSymbol
+                        mLeftPnlCtrl.SelectedSettlementType = objSecurity.SettlementType
+                        mLeftPnlCtrl.SelectedRepoType = objSecurity.Transferable
+                        mLeftPnlCtrl.SelectedRepoTenure = objSecurity.RepoTenure
+                        mLeftPnlCtrl.SelectedMaturityDate = objSecurity.DisplayMaturityDate
 
                     Else
                         Dim objTemp As SecurityBase = objScript
@@ -166,7 +166,7 @@ Partial Public Class frmListTrades
                     Dim DepositoryReceipt As SecurityBase = objScript
                     If DepositoryReceipt IsNot Nothing Then
                         pstrSeries = DepositoryReceipt.Series
-                        MEP.SelectedSeries = DepositoryReceipt.Series
+                        mLeftPnlCtrl.SelectedSeries = DepositoryReceipt.Series
                     End If
                 End If
                 ' Market 1, market 5 and non-positive exchanges skip the expiry, option and strike
@@ -191,40 +191,40 @@ Partial Public Class frmListTrades
                         ' Integer.
                         If Not strToken Is Nothing AndAlso CLng(strToken.GetValue(0)) > 0 Then
                             nToken = CLng(strToken.GetValue(0))
-                            objSecurity = BO.setting.dxsCache.GetScript(EX_NSE_VALUE, nToken, pstrMarketId)
+                            objSecurity = gobjUtilityScript.GetScript(EX_NSE_VALUE, nToken, pstrMarketId)
                         Else
-                            objSecurity = BO.setting.dxsCache.GetScript(pstrExchangeId, pstrToken, pstrMarketId)
+                            objSecurity = gobjUtilityScript.GetScript(pstrExchangeId, pstrToken, pstrMarketId)
                         End If
 
                         If objSecurity IsNot Nothing Then
-                            MEP.SelectedDisplayExpiryDate = objSecurity.DisplayExpiryDate
-                            MEP.SelectedOptionType = objSecurity.OptionType
+                            mLeftPnlCtrl.SelectedDisplayExpiryDate = objSecurity.DisplayExpiryDate
+                            mLeftPnlCtrl.SelectedOptionType = objSecurity.OptionType
                             ' A default or initial strike leaves the strike filter at
                             ' PARAMETER_NOTSET_STR.
                             If objSecurity.DisplayStrikePrice <> PARAMETER_DEFAULT_VALUE AndAlso objSecurity.DisplayStrikePrice <> PARAMETER_INITIAL_VALUE Then
-                                MEP.SelectedDisplayStrikePrice = objSecurity.DisplayStrikePrice
+                                mLeftPnlCtrl.SelectedDisplayStrikePrice = objSecurity.DisplayStrikePrice
                             End If
                         End If
                     End If
                 End If
             End If
 
-            MEP.LoginDetails = BO.setting.dxLoginDetails
+            mLeftPnlCtrl.LoginDetails = gobjUtilityLoginDetails
             ' A Nothing or blank id is normalized here, so the Trim calls below never run on
             ' Nothing.
             If pstrBackOfficeId Is Nothing OrElse pstrBackOfficeId.Trim.Length = 0 Then
                 pstrBackOfficeId = PARAMETER_NOTSET_STR
             End If
-            MEP.SelectedAccount = pstrBackOfficeId
+            mLeftPnlCtrl.SelectedAccount = pstrBackOfficeId
             ' The account prefix replaces the account only when the id is still blank after
             ' trimming.
             If pstrBackOfficeId.Trim.Length = 0 Then
                 If BackOffice.AccountPrefix.Trim.Length > 0 Then
-                    MEP.SelectedAccount = BackOffice.AccountPrefix
+                    mLeftPnlCtrl.SelectedAccount = BackOffice.AccountPrefix
                 End If
             Else
                 ' This keeps the search argument equal to the account that MEP holds.
-                pstrBackOfficeId = MEP.SelectedAccount
+                pstrBackOfficeId = mLeftPnlCtrl.SelectedAccount
             End If
 
             chkMyPendingOrders.Checked = False
@@ -233,9 +233,9 @@ Partial Public Class frmListTrades
             ' Repo searches send the repo fields of MEP in the positions that other markets use
             ' for series, instrument type, expiry, strike and option type.
             If pstrMarketId = MKT_REPO_VALUE Then
-                FindTrade(pstrBackOfficeId, pstrExchangeId, pstrMarketId, pstrSegmentId, pstrToken, pstrSymbol, MEP.SelectedSecurityType, MEP.SelectedRepoType, MEP.SelectedMaturityDate, MEP.SelectedRepoTenure, MEP.SelectedSettlementType, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, MEP.SelectedRepoLongExpiryDate, Nothing, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR)
+                FindTrade(pstrBackOfficeId, pstrExchangeId, pstrMarketId, pstrSegmentId, pstrToken, pstrSymbol, mLeftPnlCtrl.SelectedSecurityType, mLeftPnlCtrl.SelectedRepoType, mLeftPnlCtrl.SelectedMaturityDate, mLeftPnlCtrl.SelectedRepoTenure, mLeftPnlCtrl.SelectedSettlementType, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, mLeftPnlCtrl.SelectedRepoLongExpiryDate, Nothing, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR)
             Else
-                FindTrade(pstrBackOfficeId, pstrExchangeId, pstrMarketId, pstrSegmentId, pstrToken, pstrSymbol, pstrSeries, pstrInstrumentType, MEP.SelectedDisplayExpiryDate, MEP.SelectedStrikePrice, MEP.SelectedOptionType, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, MEP.SelectedLongExpiryDate, Nothing, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR)
+                FindTrade(pstrBackOfficeId, pstrExchangeId, pstrMarketId, pstrSegmentId, pstrToken, pstrSymbol, pstrSeries, pstrInstrumentType, mLeftPnlCtrl.SelectedDisplayExpiryDate, mLeftPnlCtrl.SelectedStrikePrice, mLeftPnlCtrl.SelectedOptionType, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, mLeftPnlCtrl.SelectedLongExpiryDate, Nothing, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR)
             End If
             FindTrade(False, False, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, Nothing)
             If IsOwnFiltered = True Then
@@ -250,7 +250,7 @@ Partial Public Class frmListTrades
             Me.Visible = True
             Me.Activate()
             Me.Invalidate()
-            CType(FilterSymbolTextBox, Control).Focus()
+            CType(mLeftPnlCtrl, Control).Focus()
         End If
 
         Me.Opacity = 100
@@ -259,19 +259,19 @@ Partial Public Class frmListTrades
 
         ' Removing before adding keeps one entry for this form and moves it to the end of the
         ' list.
-        If BO.setting.OpenFormsList IsNot Nothing Then
-            If BO.setting.OpenFormsList.Contains(Me) Then
-                BO.setting.OpenFormsList.Remove(Me)
+        If glstOpenForms IsNot Nothing Then
+            If glstOpenForms.Contains(Me) Then
+                glstOpenForms.Remove(Me)
             End If
-            BO.setting.OpenFormsList.Add(Me)
+            glstOpenForms.Add(Me)
         End If
         ' Removing by name first means a later form with the same Name replaces the earlier entry
         ' instead of clashing with its key.
-        If BO.setting.OpenFormsTable IsNot Nothing Then
-            If BO.setting.OpenFormsTable.Contains(Me.Name) Then
-                BO.setting.OpenFormsTable.Remove(Me.Name)
+        If 큕.Globals.ghtOpenForms IsNot Nothing Then
+            If 큕.Globals.ghtOpenForms.Contains(Me.Name) Then
+                큕.Globals.ghtOpenForms.Remove(Me.Name)
             End If
-            BO.setting.OpenFormsTable.Add(Me.Name, Me)
+            큕.Globals.ghtOpenForms.Add(Me.Name, Me)
         End If
         ' DoEvents processes pending messages before returning, so other event handlers can run at
         ' this point.
@@ -297,7 +297,7 @@ Partial Public Class frmListTrades
 
         ' As in OpenTradeBookForCMBP, default checkbox values discard the caller's contract
         ' filters.
-        If BO.setting.IsCheckBoxesDefaultValue Then
+        If mblnCheckBoxesDefaultValue Then
 
             pstrExchangeId = PARAMETER_NOTSET_INT
             pstrToken = PARAMETER_NOTSET_INT
@@ -325,16 +325,16 @@ Partial Public Class frmListTrades
         ' OpenTradeBookForCMBP.
         If pstrExchangeId <> 0 AndAlso pstrToken <> 0 AndAlso pstrMarketId <> 0 Then
             If pstrToken > 50000000 AndAlso pstrToken <= 70000000 Then
-                objScript = BO.setting.dxsCache.GetScript(pstrExchangeId, pstrToken, 200)
+                objScript = gobjUtilityScript.GetScript(pstrExchangeId, pstrToken, 200)
             ElseIf pstrToken > 70000000 Then
-                objScript = BO.setting.dxsCache.GetScript(pstrExchangeId, pstrToken, 400)
+                objScript = gobjUtilityScript.GetScript(pstrExchangeId, pstrToken, 400)
             Else
-                objScript = BO.setting.dxsCache.GetScript(pstrExchangeId, pstrToken, pstrMarketId)
+                objScript = gobjUtilityScript.GetScript(pstrExchangeId, pstrToken, pstrMarketId)
             End If
         End If
         Dim blnIsmktFilterCalled As Boolean
         blnIsmktFilterCalled = IsmktFilterCalled(objScript)
-        If MEP.SelectedLoginId <> PARAMETER_NOTSET_STR Then
+        If mLeftPnlCtrl.SelectedLoginId <> PARAMETER_NOTSET_STR Then
             blnIsmktFilterCalled = True
         End If
 
@@ -351,45 +351,45 @@ Partial Public Class frmListTrades
             SetSymbol = pstrSymbol
             SetSeries = pstrSeries
             If pstrExchangeId = PARAMETER_NOTSET_INT Then
-                MEP.selectedExchange = FILTER_PRODUCT_ALL
+                mLeftPnlCtrl.selectedExchange = FILTER_PRODUCT_ALL
             Else
-                MEP.selectedExchange = BO.setting.dxmgr.GetExchangeString(pstrExchangeId)
+                mLeftPnlCtrl.selectedExchange = gobjUtilityEMS.GetExchangeString(pstrExchangeId)
             End If
 
             If pstrMarketId = PARAMETER_NOTSET_INT Then
-                MEP.selectedMarket = FILTER_PRODUCT_ALL
+                mLeftPnlCtrl.selectedMarket = FILTER_PRODUCT_ALL
             Else
-                MEP.selectedMarket = BO.setting.dxmgr.GetMarketString(pstrMarketId)
+                mLeftPnlCtrl.selectedMarket = gobjUtilityEMS.GetMarketString(pstrMarketId)
             End If
 
             If pstrSegmentId = PARAMETER_NOTSET_INT Then
-                MEP.selectedSegment = FILTER_PRODUCT_ALL
+                mLeftPnlCtrl.selectedSegment = FILTER_PRODUCT_ALL
             Else
-                MEP.selectedSegment = BO.setting.dxmgr.GetSegmentString(pstrSegmentId)
+                mLeftPnlCtrl.selectedSegment = gobjUtilityEMS.GetSegmentString(pstrSegmentId)
             End If
 
-            MEP.SelectedBuySell = PARAMETER_NOTSET_INT
-            MEP.SelectedSymbol = pstrSymbol
-            MEP.SelectedDisplayExpiryDate = PARAMETER_NOTSET_STR
-            MEP.SelectedDisplayStrikePrice = PARAMETER_NOTSET_STR
-            MEP.SelectedOptionType = PARAMETER_NOTSET_STR
+            mLeftPnlCtrl.SelectedBuySell = PARAMETER_NOTSET_INT
+            mLeftPnlCtrl.SelectedSymbol = pstrSymbol
+            mLeftPnlCtrl.SelectedDisplayExpiryDate = PARAMETER_NOTSET_STR
+            mLeftPnlCtrl.SelectedDisplayStrikePrice = PARAMETER_NOTSET_STR
+            mLeftPnlCtrl.SelectedOptionType = PARAMETER_NOTSET_STR
             CType(cmbAccount, TextBox).Text = PARAMETER_NOTSET_STR
 
             CType(cmbProduct, ComboBox).SelectedIndex = 0
-            MEP.SetProduct = FILTER_PRODUCT_ALL
+            mLeftPnlCtrl.SetProduct = FILTER_PRODUCT_ALL
             If pstrMarketId = MKT_REPO_VALUE Then
                 If pstrExchangeId > 0 AndAlso pstrToken > 0 Then
-                    Dim objSecurity As BSEREPOContract = BO.setting.dxsCache.GetScript(pstrExchangeId, pstrToken, pstrMarketId)
+                    Dim objSecurity As BSEREPOContract = gobjUtilityScript.GetScript(pstrExchangeId, pstrToken, pstrMarketId)
                     If objSecurity IsNot Nothing Then
-                        MEP.SelectedSymbol = PARAMETER_NOTSET_STR
+                        mLeftPnlCtrl.SelectedSymbol = PARAMETER_NOTSET_STR
 
-                        MEP.SelectedSecurityType = objSecurity.SecurityType
+                        mLeftPnlCtrl.SelectedSecurityType = objSecurity.SecurityType
 
-                        MEP.SelectedRepoSymbol = pstrSymbol
-                        MEP.SelectedSettlementType = objSecurity.SettlementType
-                        MEP.SelectedRepoType = objSecurity.Transferable
-                        MEP.SelectedRepoTenure = objSecurity.RepoTenure
-                        MEP.SelectedMaturityDate = objSecurity.DisplayMaturityDate
+                        mLeftPnlCtrl.SelectedRepoSymbol = pstrSymbol
+                        mLeftPnlCtrl.SelectedSettlementType = objSecurity.SettlementType
+                        mLeftPnlCtrl.SelectedRepoType = objSecurity.Transferable
+                        mLeftPnlCtrl.SelectedRepoTenure = objSecurity.RepoTenure
+                        mLeftPnlCtrl.SelectedMaturityDate = objSecurity.DisplayMaturityDate
 
                     Else
                         Dim objTemp As SecurityBase = objScript
@@ -404,7 +404,7 @@ Partial Public Class frmListTrades
                     Dim DepositoryReceipt As SecurityBase = objScript
                     If DepositoryReceipt IsNot Nothing Then
                         pstrSeries = DepositoryReceipt.Series
-                        MEP.SelectedSeries = DepositoryReceipt.Series
+                        mLeftPnlCtrl.SelectedSeries = DepositoryReceipt.Series
                     End If
                 End If
                 If String.IsNullOrWhiteSpace(pstrExchangeId) = False AndAlso pstrExchangeId > 0 AndAlso String.IsNullOrWhiteSpace(pstrMarketId) = False AndAlso pstrMarketId > 1 AndAlso pstrMarketId <> 5 Then
@@ -423,42 +423,42 @@ Partial Public Class frmListTrades
                         If Not strToken Is Nothing AndAlso CLng(strToken.GetValue(0)) > 0 Then
 
                             nToken = CLng(strToken.GetValue(0))
-                            objSecurity = BO.setting.dxsCache.GetScript(EX_NSE_VALUE, nToken, pstrMarketId)
+                            objSecurity = gobjUtilityScript.GetScript(EX_NSE_VALUE, nToken, pstrMarketId)
                         Else
-                            objSecurity = BO.setting.dxsCache.GetScript(pstrExchangeId, pstrToken, pstrMarketId)
+                            objSecurity = gobjUtilityScript.GetScript(pstrExchangeId, pstrToken, pstrMarketId)
                         End If
                         If objSecurity IsNot Nothing Then
-                            MEP.SelectedDisplayExpiryDate = objSecurity.DisplayExpiryDate
-                            MEP.SelectedOptionType = objSecurity.OptionType
+                            mLeftPnlCtrl.SelectedDisplayExpiryDate = objSecurity.DisplayExpiryDate
+                            mLeftPnlCtrl.SelectedOptionType = objSecurity.OptionType
                             If objSecurity.DisplayStrikePrice <> PARAMETER_DEFAULT_VALUE AndAlso objSecurity.DisplayStrikePrice <> PARAMETER_INITIAL_VALUE Then
-                                MEP.SelectedDisplayStrikePrice = objSecurity.DisplayStrikePrice
+                                mLeftPnlCtrl.SelectedDisplayStrikePrice = objSecurity.DisplayStrikePrice
                             End If
                         End If
                     End If
                 End If
             End If
 
-            MEP.LoginDetails = BO.setting.dxLoginDetails
+            mLeftPnlCtrl.LoginDetails = gobjUtilityLoginDetails
             ' The id is normalized before the Trim calls below, which would fail on Nothing.
             If pstrBackOfficeId Is Nothing OrElse pstrBackOfficeId.Trim.Length = 0 Then
                 pstrBackOfficeId = PARAMETER_NOTSET_STR
             End If
-            MEP.SelectedAccount = pstrBackOfficeId
+            mLeftPnlCtrl.SelectedAccount = pstrBackOfficeId
             If pstrBackOfficeId.Trim.Length = 0 Then
                 If BackOffice.AccountPrefix.Trim.Length > 0 Then
-                    MEP.SelectedAccount = BackOffice.AccountPrefix
+                    mLeftPnlCtrl.SelectedAccount = BackOffice.AccountPrefix
                 End If
             Else
-                pstrBackOfficeId = MEP.SelectedAccount
+                pstrBackOfficeId = mLeftPnlCtrl.SelectedAccount
             End If
 
             chkMyPendingOrders.Checked = False
             chkMyExecutedOrders.Checked = False
 
             If pstrMarketId = MKT_REPO_VALUE Then
-                FindTrade(pstrBackOfficeId, pstrExchangeId, pstrMarketId, pstrSegmentId, pstrToken, pstrSymbol, MEP.SelectedSecurityType, MEP.SelectedRepoType, MEP.SelectedMaturityDate, MEP.SelectedRepoTenure, MEP.SelectedSettlementType, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, MEP.SelectedRepoLongExpiryDate, Nothing, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR)
+                FindTrade(pstrBackOfficeId, pstrExchangeId, pstrMarketId, pstrSegmentId, pstrToken, pstrSymbol, mLeftPnlCtrl.SelectedSecurityType, mLeftPnlCtrl.SelectedRepoType, mLeftPnlCtrl.SelectedMaturityDate, mLeftPnlCtrl.SelectedRepoTenure, mLeftPnlCtrl.SelectedSettlementType, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, mLeftPnlCtrl.SelectedRepoLongExpiryDate, Nothing, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR)
             Else
-                FindTrade(pstrBackOfficeId, pstrExchangeId, pstrMarketId, pstrSegmentId, pstrToken, pstrSymbol, pstrSeries, pstrInstrumentType, MEP.SelectedDisplayExpiryDate, MEP.SelectedStrikePrice, MEP.SelectedOptionType, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, MEP.SelectedLongExpiryDate, Nothing, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR)
+                FindTrade(pstrBackOfficeId, pstrExchangeId, pstrMarketId, pstrSegmentId, pstrToken, pstrSymbol, pstrSeries, pstrInstrumentType, mLeftPnlCtrl.SelectedDisplayExpiryDate, mLeftPnlCtrl.SelectedStrikePrice, mLeftPnlCtrl.SelectedOptionType, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, mLeftPnlCtrl.SelectedLongExpiryDate, Nothing, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR)
             End If
             FindTrade(False, False, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, PARAMETER_NOTSET_STR, Nothing)
             If IsOwnFiltered = True Then
@@ -470,23 +470,23 @@ Partial Public Class frmListTrades
             Me.Visible = True
             Me.Activate()
             Me.Invalidate()
-            CType(FilterSymbolTextBox, Control).Focus()
+            CType(mLeftPnlCtrl, Control).Focus()
         End If
 
         Me.Visible = True
 
         ' Removing before adding keeps the list and the table with one entry per form.
-        If BO.setting.OpenFormsList IsNot Nothing Then
-            If BO.setting.OpenFormsList.Contains(Me) Then
-                BO.setting.OpenFormsList.Remove(Me)
+        If glstOpenForms IsNot Nothing Then
+            If glstOpenForms.Contains(Me) Then
+                glstOpenForms.Remove(Me)
             End If
-            BO.setting.OpenFormsList.Add(Me)
+            glstOpenForms.Add(Me)
         End If
-        If BO.setting.OpenFormsTable IsNot Nothing Then
-            If BO.setting.OpenFormsTable.Contains(Me.Name) Then
-                BO.setting.OpenFormsTable.Remove(Me.Name)
+        If 큕.Globals.ghtOpenForms IsNot Nothing Then
+            If 큕.Globals.ghtOpenForms.Contains(Me.Name) Then
+                큕.Globals.ghtOpenForms.Remove(Me.Name)
             End If
-            BO.setting.OpenFormsTable.Add(Me.Name, Me)
+            큕.Globals.ghtOpenForms.Add(Me.Name, Me)
         End If
         Application.DoEvents()
     End Sub

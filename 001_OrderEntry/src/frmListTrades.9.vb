@@ -24,7 +24,7 @@ Partial Public Class frmListTrades
         End If
         ' In offline mode the exchange, token, market, symbol, series and segment passed in are
         ' replaced.
-        If modGlobal.gblnIsOffline Then
+        If gblnIsOffline Then
             pstrExchangeId = fn.f()
             pstrToken = fn.f()
             pstrMarketId = fn.f()
@@ -51,17 +51,17 @@ Partial Public Class frmListTrades
         ' uses 200. Any of the three that is not numeric makes CDbl throw here.
         If CDbl(pstrExchangeId) <> 0 AndAlso CDbl(pstrToken) <> 0 AndAlso Not CDbl(pstrMarketId) = 0 Then
             If CDbl(pstrToken) > 50000000 AndAlso CDbl(pstrToken) <= 70000000 Then
-                lobjScript = modGlobal.gobjContractStore.GetScript(CInt(pstrExchangeId), CLng(pstrToken), 200)
+                lobjScript = gobjUtilityScript.GetScript(CInt(pstrExchangeId), CLng(pstrToken), 200)
             ElseIf CDbl(pstrToken) > 70000000 Then
-                lobjScript = modGlobal.gobjContractStore.GetScript(CInt(pstrExchangeId), CLng(pstrToken), 400)
+                lobjScript = gobjUtilityScript.GetScript(CInt(pstrExchangeId), CLng(pstrToken), 400)
             Else
-                lobjScript = modGlobal.gobjContractStore.GetScript(CInt(pstrExchangeId), CLng(pstrToken), CInt(pstrMarketId))
+                lobjScript = gobjUtilityScript.GetScript(CInt(pstrExchangeId), CLng(pstrToken), CInt(pstrMarketId))
             End If
         End If
         Dim lblnChanged As Boolean = Me.IsFilterChanged(lobjScript)
         ' A different login in the selector always forces a reload, even when the instrument
         ' filter matches.
-        If selectedLoginControl.SelectedLoginId <> fn.q() Then lblnChanged = True
+        If mLeftPnlCtrl.SelectedLoginId <> fn.q() Then lblnChanged = True
         ' Keyboard reopen states: PrevFilter 2 without the own filter, or PrevFilter 1 with it,
         ' always forces a reload. The other two combinations keep the result of the filter
         ' comparison.
@@ -80,41 +80,41 @@ Partial Public Class frmListTrades
             SetSymbol = pstrSymbol
             SetSeries = pstrSeries
             If pstrExchangeId = fn.f() Then
-                selectedLoginControl.selectedExchange = fn.a()
+                mLeftPnlCtrl.selectedExchange = fn.a()
             Else
-                selectedLoginControl.selectedExchange = modGlobal.gobjUtilityEMS.GetExchangeString(pstrExchangeId)
+                mLeftPnlCtrl.selectedExchange = gobjUtilityEMS.GetExchangeString(pstrExchangeId)
             End If
             If pstrMarketId = fn.f() Then
-                selectedLoginControl.selectedMarket = fn.a()
+                mLeftPnlCtrl.selectedMarket = fn.a()
             Else
-                selectedLoginControl.selectedMarket = modGlobal.gobjUtilityEMS.GetMarketString(pstrMarketId)
+                mLeftPnlCtrl.selectedMarket = gobjUtilityEMS.GetMarketString(pstrMarketId)
             End If
             If pstrSegmentId = fn.f() Then
-                selectedLoginControl.selectedSegment = fn.a()
+                mLeftPnlCtrl.selectedSegment = fn.a()
             Else
-                selectedLoginControl.selectedSegment = modGlobal.gobjUtilityEMS.GetSegmentString(pstrSegmentId)
+                mLeftPnlCtrl.selectedSegment = gobjUtilityEMS.GetSegmentString(pstrSegmentId)
             End If
-            If pstrBuySellIndicator Is Nothing OrElse pstrBuySellIndicator.Trim().Length = 0 Then selectedLoginControl.SelectedBuySell = fn.f()
-            selectedLoginControl.SelectedSymbol = pstrSymbol
-            selectedLoginControl.SelectedDisplayExpiryDate = fn.q()
-            selectedLoginControl.SelectedDisplayStrikePrice = fn.q()
-            selectedLoginControl.SelectedOptionType = fn.q()
-            txtSearch.Text = fn.q()
+            If pstrBuySellIndicator Is Nothing OrElse pstrBuySellIndicator.Trim().Length = 0 Then mLeftPnlCtrl.SelectedBuySell = fn.f()
+            mLeftPnlCtrl.SelectedSymbol = pstrSymbol
+            mLeftPnlCtrl.SelectedDisplayExpiryDate = fn.q()
+            mLeftPnlCtrl.SelectedDisplayStrikePrice = fn.q()
+            mLeftPnlCtrl.SelectedOptionType = fn.q()
+            txtOrderId.Text = fn.q()
             cboSearchType.SelectedIndex = 0
-            If pstrIntraDay = fn.q() Then selectedLoginControl.SetProduct = fn.a()
+            If pstrIntraDay = fn.q() Then mLeftPnlCtrl.SetProduct = fn.a()
             If pstrMarketId = Constants.General.MKT_REPO_VALUE Then
                 ' Repo details are copied only for positive exchange and token ids. Without a repo
                 ' contract, the series comes from the contract already looked up.
                 If CDbl(pstrExchangeId) > 0 AndAlso CDbl(pstrToken) > 0 Then
-                    Dim lobjRepo As Utilities.BSEREPOContract = CType(modGlobal.gobjContractStore.GetScript(CInt(pstrExchangeId), CLng(pstrToken), CInt(pstrMarketId)), Utilities.BSEREPOContract)
+                    Dim lobjRepo As Utilities.BSEREPOContract = CType(gobjUtilityScript.GetScript(CInt(pstrExchangeId), CLng(pstrToken), CInt(pstrMarketId)), Utilities.BSEREPOContract)
                     If lobjRepo IsNot Nothing Then
-                        selectedLoginControl.SelectedSymbol = fn.q()
-                        selectedLoginControl.SelectedSecurityType = lobjRepo.SecurityType
-                        selectedLoginControl.SelectedRepoSymbol = pstrSymbol
-                        selectedLoginControl.SelectedSettlementType = lobjRepo.SettlementType
-                        selectedLoginControl.SelectedRepoType = lobjRepo.Transferable
-                        selectedLoginControl.SelectedRepoTenure = lobjRepo.RepoTenure
-                        selectedLoginControl.SelectedMaturityDate = lobjRepo.DisplayMaturityDate
+                        mLeftPnlCtrl.SelectedSymbol = fn.q()
+                        mLeftPnlCtrl.SelectedSecurityType = lobjRepo.SecurityType
+                        mLeftPnlCtrl.SelectedRepoSymbol = pstrSymbol
+                        mLeftPnlCtrl.SelectedSettlementType = lobjRepo.SettlementType
+                        mLeftPnlCtrl.SelectedRepoType = lobjRepo.Transferable
+                        mLeftPnlCtrl.SelectedRepoTenure = lobjRepo.RepoTenure
+                        mLeftPnlCtrl.SelectedMaturityDate = lobjRepo.DisplayMaturityDate
                     Else
                         Dim lobjSecurity As Utilities.SecurityBase = CType(lobjScript, Utilities.SecurityBase)
                         If lobjSecurity IsNot Nothing Then pstrSeries = lobjSecurity.Series
@@ -127,7 +127,7 @@ Partial Public Class frmListTrades
                     Dim lobjEquity As Utilities.SecurityBase = CType(lobjScript, Utilities.SecurityBase)
                     If lobjEquity IsNot Nothing Then
                         pstrSeries = lobjEquity.Series
-                        selectedLoginControl.SelectedSeries = lobjEquity.Series
+                        mLeftPnlCtrl.SelectedSeries = lobjEquity.Series
                     End If
                 End If
                 ' Expiry, strike and option type are filled only when the exchange id is positive
@@ -143,28 +143,28 @@ Partial Public Class frmListTrades
                         Dim lobjContract As Utilities.ContractBase
                         If lstrTokens IsNot Nothing AndAlso CLng(lstrTokens.GetValue(0)) > 0 Then
                             lintToken = CInt(CLng(lstrTokens.GetValue(0)))
-                            lobjContract = CType(modGlobal.gobjContractStore.GetScript(CInt(Constants.General.EX_NSE_VALUE), lintToken, CInt(pstrMarketId)), Utilities.ContractBase)
+                            lobjContract = CType(gobjUtilityScript.GetScript(CInt(Constants.General.EX_NSE_VALUE), lintToken, CInt(pstrMarketId)), Utilities.ContractBase)
                         Else
-                            lobjContract = CType(modGlobal.gobjContractStore.GetScript(CInt(pstrExchangeId), CLng(pstrToken), CInt(pstrMarketId)), Utilities.ContractBase)
+                            lobjContract = CType(gobjUtilityScript.GetScript(CInt(pstrExchangeId), CLng(pstrToken), CInt(pstrMarketId)), Utilities.ContractBase)
                         End If
                         If lobjContract IsNot Nothing Then
-                            selectedLoginControl.SelectedDisplayExpiryDate = lobjContract.DisplayExpiryDate
-                            selectedLoginControl.SelectedOptionType = lobjContract.OptionType
-                            If lobjContract.DisplayStrikePrice <> CDbl(fn.d()) AndAlso Not lobjContract.DisplayStrikePrice = CDbl(fn.k()) Then selectedLoginControl.SelectedDisplayStrikePrice = CStr(lobjContract.DisplayStrikePrice)
+                            mLeftPnlCtrl.SelectedDisplayExpiryDate = lobjContract.DisplayExpiryDate
+                            mLeftPnlCtrl.SelectedOptionType = lobjContract.OptionType
+                            If lobjContract.DisplayStrikePrice <> CDbl(fn.d()) AndAlso Not lobjContract.DisplayStrikePrice = CDbl(fn.k()) Then mLeftPnlCtrl.SelectedDisplayStrikePrice = CStr(lobjContract.DisplayStrikePrice)
                         End If
                     End If
                 End If
             End If
-            selectedLoginControl.LoginDetails = modGlobal.gobjLoginDetails
+            mLeftPnlCtrl.LoginDetails = gobjUtilityLoginDetails
             ' A blank account leaves the back office account prefix in the selector, when one is
             ' set. Otherwise the account is read back from the control, so that ApplyFilter gets
             ' the value the control accepted.
             If pstrBackOfficeId Is Nothing OrElse pstrBackOfficeId.Trim().Length = 0 Then pstrBackOfficeId = fn.q()
-            selectedLoginControl.SelectedAccount = pstrBackOfficeId
+            mLeftPnlCtrl.SelectedAccount = pstrBackOfficeId
             If pstrBackOfficeId.Trim().Length = 0 Then
-                If LoginBackOfficeIdControl.BackOffice.AccountPrefix.Trim().Length > 0 Then selectedLoginControl.SelectedAccount = LoginBackOfficeIdControl.BackOffice.AccountPrefix
+                If LoginBackOfficeIdControl.BackOffice.AccountPrefix.Trim().Length > 0 Then mLeftPnlCtrl.SelectedAccount = LoginBackOfficeIdControl.BackOffice.AccountPrefix
             Else
-                pstrBackOfficeId = selectedLoginControl.SelectedAccount
+                pstrBackOfficeId = mLeftPnlCtrl.SelectedAccount
             End If
             chkSelectAll.Checked = False
             chkSummary.Checked = False
@@ -172,9 +172,9 @@ Partial Public Class frmListTrades
             ' type go into the ApplyFilter slots that other markets use for series, instrument,
             ' expiry, strike and option type.
             If pstrMarketId = Constants.General.MKT_REPO_VALUE Then
-                Me.ApplyFilter(pstrBackOfficeId, pstrExchangeId, pstrMarketId, pstrSegmentId, pstrToken, pstrSymbol, selectedLoginControl.SelectedSecurityType, selectedLoginControl.SelectedRepoType, selectedLoginControl.SelectedMaturityDate, selectedLoginControl.SelectedRepoTenure, selectedLoginControl.SelectedSettlementType, pstrBuySellIndicator, pstrIntraDay, pstrGroup, pstrBookType, pstrAggregate, pstrStatus, CStr(selectedLoginControl.SelectedRepoLongExpiryDate), Nothing, fn.q(), fn.q(), fn.q())
+                Me.ApplyFilter(pstrBackOfficeId, pstrExchangeId, pstrMarketId, pstrSegmentId, pstrToken, pstrSymbol, mLeftPnlCtrl.SelectedSecurityType, mLeftPnlCtrl.SelectedRepoType, mLeftPnlCtrl.SelectedMaturityDate, mLeftPnlCtrl.SelectedRepoTenure, mLeftPnlCtrl.SelectedSettlementType, pstrBuySellIndicator, pstrIntraDay, pstrGroup, pstrBookType, pstrAggregate, pstrStatus, CStr(mLeftPnlCtrl.SelectedRepoLongExpiryDate), Nothing, fn.q(), fn.q(), fn.q())
             Else
-                Me.ApplyFilter(pstrBackOfficeId, pstrExchangeId, pstrMarketId, pstrSegmentId, pstrToken, pstrSymbol, pstrSeries, pstrInstrumentType, selectedLoginControl.SelectedDisplayExpiryDate, selectedLoginControl.SelectedStrikePrice, selectedLoginControl.SelectedOptionType, pstrBuySellIndicator, pstrIntraDay, pstrGroup, pstrBookType, pstrAggregate, pstrStatus, CStr(selectedLoginControl.SelectedLongExpiryDate), Nothing, fn.q(), fn.q(), fn.q())
+                Me.ApplyFilter(pstrBackOfficeId, pstrExchangeId, pstrMarketId, pstrSegmentId, pstrToken, pstrSymbol, pstrSeries, pstrInstrumentType, mLeftPnlCtrl.SelectedDisplayExpiryDate, mLeftPnlCtrl.SelectedStrikePrice, mLeftPnlCtrl.SelectedOptionType, pstrBuySellIndicator, pstrIntraDay, pstrGroup, pstrBookType, pstrAggregate, pstrStatus, CStr(mLeftPnlCtrl.SelectedLongExpiryDate), Nothing, fn.q(), fn.q(), fn.q())
             End If
             ' Runs after ApplyFilter so that the search uses the new filter.
             FindTrade(False, False, fn.q(), fn.q(), fn.q(), fn.q(), fn.q(), Nothing)
@@ -188,18 +188,18 @@ Partial Public Class frmListTrades
             Me.Visible = True
             Me.Activate()
             Me.Invalidate()
-            lvwTrades.Focus()
+            lstOrders.Focus()
         End If
         ' Removing and then adding moves this form to the end of the open-forms list.
-        If modGlobal.glstOpenForms IsNot Nothing Then
-            If modGlobal.glstOpenForms.Contains(Me) Then modGlobal.glstOpenForms.Remove(Me)
-            modGlobal.glstOpenForms.Add(Me)
+        If glstOpenForms IsNot Nothing Then
+            If glstOpenForms.Contains(Me) Then glstOpenForms.Remove(Me)
+            glstOpenForms.Add(Me)
         End If
-        If modGlobal.ghtOpenForms IsNot Nothing Then
+        If 큕.Globals.ghtOpenForms IsNot Nothing Then
             ' Removing first keeps a single entry per form name, so adding under the same key does
             ' not collide.
-            If modGlobal.ghtOpenForms.Contains(Me.Name) Then modGlobal.ghtOpenForms.Remove(Me.Name)
-            modGlobal.ghtOpenForms.Add(Me.Name, Me)
+            If 큕.Globals.ghtOpenForms.Contains(Me.Name) Then 큕.Globals.ghtOpenForms.Remove(Me.Name)
+            큕.Globals.ghtOpenForms.Add(Me.Name, Me)
         End If
         ' Lets queued paint and activation messages run before the caller continues.
         Application.DoEvents()
@@ -216,8 +216,8 @@ Partial Public Class frmListTrades
         Dim lstrMarket As String = fn.q()
         Dim lstrSeries As String = fn.q()
         If pobjScript IsNot Nothing Then
-            lstrExchange = modGlobal.gobjUtilityEMS.GetExchangeString(CStr(pobjScript.ExchangeId))
-            lstrMarket = modGlobal.gobjUtilityEMS.GetMarketString(CStr(pobjScript.MarketId))
+            lstrExchange = gobjUtilityEMS.GetExchangeString(CStr(pobjScript.ExchangeId))
+            lstrMarket = gobjUtilityEMS.GetMarketString(CStr(pobjScript.MarketId))
             If lstrExchange = Constants.General.EX_NSE AndAlso lstrMarket = Constants.General.MKT_EQUITY Then
                 Dim lobjSecurity As Utilities.SecurityBase = CType(pobjScript, Utilities.SecurityBase)
                 If lobjSecurity IsNot Nothing Then lstrSeries = lobjSecurity.Series
@@ -259,7 +259,7 @@ Partial Public Class frmListTrades
                 If pobjScript.MarketId = CDbl(Constants.General.MKT_REPO_VALUE) Then
                     Dim lobjRepo As Utilities.BSEREPOContract = CType(pobjScript, Utilities.BSEREPOContract)
                     If mstrFilterValues(3) IsNot Nothing AndAlso mstrFilterValues(3).Trim().Length > 0 AndAlso DirectCast(lobjRepo, Utilities.ContractBase).DisplayExpiryDate.Trim().ToUpper() <> mstrFilterValues(3).Trim().ToUpper() Then lblnChanged = True
-                    If mstrFilterValues(5) IsNot Nothing AndAlso mstrFilterValues(5).Trim().Length > 0 AndAlso UCase(mstrFilterValues(5)) <> fn.a() AndAlso modGlobal.gobjUtilityEMS.GetSegmentString(CStr(Utilities.UtilitiesHelper.UtilityEMS.GetSegmentIDBasedonInstrument(DirectCast(lobjRepo, Utilities.ContractBase).InstrumentName, fn.m(), CStr(pobjScript.ExchangeId)))).ToString().Trim().ToUpper() <> mstrFilterValues(5).Trim().ToUpper() Then lblnChanged = True
+                    If mstrFilterValues(5) IsNot Nothing AndAlso mstrFilterValues(5).Trim().Length > 0 AndAlso UCase(mstrFilterValues(5)) <> fn.a() AndAlso gobjUtilityEMS.GetSegmentString(CStr(Utilities.UtilitiesHelper.UtilityEMS.GetSegmentIDBasedonInstrument(DirectCast(lobjRepo, Utilities.ContractBase).InstrumentName, fn.m(), CStr(pobjScript.ExchangeId)))).ToString().Trim().ToUpper() <> mstrFilterValues(5).Trim().ToUpper() Then lblnChanged = True
                     ' Tenure is compared as a number, so "7" and "7.0" are equal.
                     If mstrFilterValues(4) IsNot Nothing AndAlso mstrFilterValues(4).Trim().Length > 0 AndAlso IsNumeric(mstrFilterValues(4)) Then If Not CDbl(lobjRepo.RepoTenure.ToString().Trim().ToUpper()) = CDbl(CDec(mstrFilterValues(4).Trim().ToUpper())) Then lblnChanged = True
                     ' Only the first character of the settlement type is checked against the start
@@ -268,7 +268,7 @@ Partial Public Class frmListTrades
                 Else
                     Dim lobjContract As Utilities.ContractBase = CType(pobjScript, Utilities.ContractBase)
                     If mstrFilterValues(3) IsNot Nothing AndAlso mstrFilterValues(3).Trim().Length > 0 AndAlso lobjContract.DisplayExpiryDate.Trim().ToUpper() <> mstrFilterValues(3).Trim().ToUpper() Then lblnChanged = True
-                    If mstrFilterValues(5) IsNot Nothing AndAlso mstrFilterValues(5).Trim().Length > 0 AndAlso UCase(mstrFilterValues(5)) <> fn.a() AndAlso modGlobal.gobjUtilityEMS.GetSegmentString(CStr(Utilities.UtilitiesHelper.UtilityEMS.GetSegmentIDBasedonInstrument(lobjContract.InstrumentName, fn.m(), CStr(lobjContract.ExchangeId)))).ToString().Trim().ToUpper() <> mstrFilterValues(5).Trim().ToUpper() Then lblnChanged = True
+                    If mstrFilterValues(5) IsNot Nothing AndAlso mstrFilterValues(5).Trim().Length > 0 AndAlso UCase(mstrFilterValues(5)) <> fn.a() AndAlso gobjUtilityEMS.GetSegmentString(CStr(Utilities.UtilitiesHelper.UtilityEMS.GetSegmentIDBasedonInstrument(lobjContract.InstrumentName, fn.m(), CStr(lobjContract.ExchangeId)))).ToString().Trim().ToUpper() <> mstrFilterValues(5).Trim().ToUpper() Then lblnChanged = True
                     If mstrFilterValues(4) IsNot Nothing AndAlso mstrFilterValues(4).Trim().Length > 0 AndAlso IsNumeric(mstrFilterValues(4)) Then If Not CDbl(lobjContract.DisplayStrikePrice.ToString().Trim().ToUpper()) = CDbl(CDec(mstrFilterValues(4).Trim().ToUpper())) Then lblnChanged = True
                     ' Only the first character of the option type is checked against the start of
                     ' the filter text. For example, "CE" matches a filter beginning with "C".
@@ -310,20 +310,20 @@ Partial Public Class frmListTrades
         If (PrevFilter = 1 And IsOwnFiltered = False) Then
             OpenTradeBook(fn.q(), fn.f(), fn.f(), fn.f(), fn.f(), fn.q(), fn.q(), fn.q(), fn.q(), fn.q(), fn.q(), fn.q(), fn.q(), fn.q(), fn.q(), fn.q(), fn.q()) '' select task plus all user 
         ElseIf (PrevFilter = 1 And IsOwnFiltered = True) Then 'Task Filumter --Own filter - for changed underluing' 
-            OpenTradeBook(selectedLoginControl.SelectedAccount, modGlobal.gobjUtilityEMS.GetExchangeId(selectedLoginControl.selectedExchange),
-            modGlobal.gobjUtilityEMS.GetMarketId(selectedLoginControl.selectedMarket), fn.q(), fn.f(), selectedLoginControl.SelectedSymbol, selectedLoginControl.SelectedSeries,
-            selectedLoginControl.SelectedInstrumentName, selectedLoginControl.SelectedDisplayExpiryDate, selectedLoginControl.SelectedDisplayStrikePrice,
-            selectedLoginControl.SelectedOptionType, selectedLoginControl.SelectedBuySell, selectedLoginControl.SelectDay, fn.q(), fn.q(), fn.q(), fn.q())
+            OpenTradeBook(mLeftPnlCtrl.SelectedAccount, gobjUtilityEMS.GetExchangeId(mLeftPnlCtrl.selectedExchange),
+            gobjUtilityEMS.GetMarketId(mLeftPnlCtrl.selectedMarket), fn.q(), fn.f(), mLeftPnlCtrl.SelectedSymbol, mLeftPnlCtrl.SelectedSeries,
+            mLeftPnlCtrl.SelectedInstrumentName, mLeftPnlCtrl.SelectedDisplayExpiryDate, mLeftPnlCtrl.SelectedDisplayStrikePrice,
+            mLeftPnlCtrl.SelectedOptionType, mLeftPnlCtrl.SelectedBuySell, mLeftPnlCtrl.SelectDay, fn.q(), fn.q(), fn.q(), fn.q())
 
 
             LoadNewToken()
         ElseIf (PrevFilter = 2 And IsOwnFiltered = True) Then '' select own filter 
             OpenTradeBook(fn.q(), fn.f(), fn.f(), fn.f(), fn.f(), fn.q(), fn.q(), fn.q(), fn.q(), fn.q(), fn.q(), fn.q(), fn.q(), fn.q(), fn.q(), fn.q(), fn.q())
         ElseIf (PrevFilter = 2 And IsOwnFiltered = False) Then 'Own Filter 
-            OpenTradeBook(selectedLoginControl.SelectedAccount, modGlobal.gobjUtilityEMS.GetExchangeId(selectedLoginControl.selectedExchange),
-            modGlobal.gobjUtilityEMS.GetMarketId(selectedLoginControl.selectedMarket), fn.q(), fn.f(), selectedLoginControl.SelectedSymbol, selectedLoginControl.SelectedSeries,
-            selectedLoginControl.SelectedInstrumentName, selectedLoginControl.SelectedDisplayExpiryDate, selectedLoginControl.SelectedDisplayStrikePrice,
-            selectedLoginControl.SelectedOptionType, selectedLoginControl.SelectedBuySell, selectedLoginControl.SelectDay, fn.q(), fn.q(), fn.q(), fn.q())
+            OpenTradeBook(mLeftPnlCtrl.SelectedAccount, gobjUtilityEMS.GetExchangeId(mLeftPnlCtrl.selectedExchange),
+            gobjUtilityEMS.GetMarketId(mLeftPnlCtrl.selectedMarket), fn.q(), fn.f(), mLeftPnlCtrl.SelectedSymbol, mLeftPnlCtrl.SelectedSeries,
+            mLeftPnlCtrl.SelectedInstrumentName, mLeftPnlCtrl.SelectedDisplayExpiryDate, mLeftPnlCtrl.SelectedDisplayStrikePrice,
+            mLeftPnlCtrl.SelectedOptionType, mLeftPnlCtrl.SelectedBuySell, mLeftPnlCtrl.SelectDay, fn.q(), fn.q(), fn.q(), fn.q())
 
 
             LoadNewToken()

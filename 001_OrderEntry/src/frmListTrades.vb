@@ -10,7 +10,7 @@ Partial Public Class frmListTrades
     Private Sub InitializeComponent()
         components = New ComponentModel.Container()
         MakeNewLeftPanel = New cmpPanel(components)
-        UserConfiguration = New cmpCheckbox(components)
+        chkAllSchema = New cmpCheckbox(components)
         TableLayoutPanel6 = New TableLayoutPanel()
         Label27 = New cmpLabel(components)
         Label17 = New cmpLabel(components)
@@ -57,7 +57,7 @@ Partial Public Class frmListTrades
         ' MakeNewLeftPanel
         ' 
         MakeNewLeftPanel.AutoScroll = True
-        MakeNewLeftPanel.Controls.Add(UserConfiguration)
+        MakeNewLeftPanel.Controls.Add(chkAllSchema)
         MakeNewLeftPanel.Controls.Add(TableLayoutPanel6)
         MakeNewLeftPanel.Controls.Add(Panel2)
         MakeNewLeftPanel.Controls.Add(mLeftPnlCtrl)
@@ -73,19 +73,19 @@ Partial Public Class frmListTrades
         ' 
         ' UserConfiguration
         ' 
-        UserConfiguration.AutoSize = True
-        UserConfiguration.BackColor = SystemColors.Control
-        UserConfiguration.Font = New Font(a.fn.쿼(), 8.25F)
-        UserConfiguration.ForeColor = Color.FromArgb(CByte(0), CByte(0), CByte(0))
-        UserConfiguration.Location = New Point(9, 448)
-        UserConfiguration.Name = a.fn.큟큈()
-        UserConfiguration.Size = New Size(79, 17)
-        UserConfiguration.SkipBackColorOverride = False
-        UserConfiguration.SkipFontOverride = False
-        UserConfiguration.SkipForeColorOverride = False
-        UserConfiguration.TabIndex = 69
-        UserConfiguration.Text = a.fn.큟큘()
-        UserConfiguration.UseVisualStyleBackColor = False
+        chkAllSchema.AutoSize = True
+        chkAllSchema.BackColor = SystemColors.Control
+        chkAllSchema.Font = New Font(a.fn.쿼(), 8.25F)
+        chkAllSchema.ForeColor = Color.FromArgb(CByte(0), CByte(0), CByte(0))
+        chkAllSchema.Location = New Point(9, 448)
+        chkAllSchema.Name = a.fn.큟큈()
+        chkAllSchema.Size = New Size(79, 17)
+        chkAllSchema.SkipBackColorOverride = False
+        chkAllSchema.SkipFontOverride = False
+        chkAllSchema.SkipForeColorOverride = False
+        chkAllSchema.TabIndex = 69
+        chkAllSchema.Text = a.fn.큟큘()
+        chkAllSchema.UseVisualStyleBackColor = False
         ' 
         ' TableLayoutPanel6
         ' 

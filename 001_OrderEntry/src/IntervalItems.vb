@@ -1,4 +1,16 @@
 Public Class IntervalItems
+    ''' <summary>
+    ''' The units of an interval's text: "10 Secs", "2 Mins", "1:30 Mins" (Colan splits minutes from
+    ''' seconds, as GetTime reads it back).
+    ''' </summary>
+    Private NotInheritable Class LanguageConstants
+        Public Const Seconds As String = " Secs"
+        Public Const Sec As String = "Sec"
+        Public Const Mins As String = " Mins"
+        Public Const Colan As String = ":"
+        Public Const Blank As String = ""
+    End Class
+
     Private mintSeconds As Integer
     Public Sub New(ByVal pintSeconds As Integer)
         mintSeconds = pintSeconds

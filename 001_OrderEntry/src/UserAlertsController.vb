@@ -1,3 +1,4 @@
+Imports Utilities
 Imports System.Text
 Imports Utilities.UtilitiesHelper
 Imports RecordSplitter.RecordHelper

@@ -1,3 +1,4 @@
+Imports Utilities
 Imports Constants
 Imports Constants.General
 Imports Infrastructure

@@ -1,3 +1,4 @@
+Imports Utilities
 Imports Finisar.SQLite
 Imports System.Text
 Imports Infrastructure
@@ -397,9 +398,9 @@ Public Class UserWindowSettings
                                 mstrValues(ScreenFields.Width) = CStr(pobj.Size.Width)
                                 mstrValues(ScreenFields.Height) = CStr(pobj.Size.Height)
 
-                                ' The database is opened for Login.UserId on each entry, not for
+                                ' The database is opened for the logged-in user on each entry, not for
                                 ' an id passed in by the caller.
-                                Call LocalDbUtility.OpenUserSpecificDatabase(pobjConnection, Login.UserId, Constants.General.DATABASE_USER_SCREEN_FIELDS, False)
+                                Call LocalDbUtility.OpenUserSpecificDatabase(pobjConnection, gobjUtilityLoginDetails.UserId, Constants.General.DATABASE_USER_SCREEN_FIELDS, False)
 
                                 ' Chooses update or insert per screen. Because SCREEN is the
                                 ' primary key, an insert for a name already present would fail.
@@ -424,7 +425,7 @@ Public Class UserWindowSettings
                                 mstrValues(ScreenFields.Width) = CStr(pobj.Size.Width)
                                 mstrValues(ScreenFields.Height) = CStr(pobj.Size.Height)
 
-                                Call LocalDbUtility.OpenUserSpecificDatabase(pobjConnection, Login.UserId, Constants.General.DATABASE_USER_SCREEN_FIELDS, False)
+                                Call LocalDbUtility.OpenUserSpecificDatabase(pobjConnection, gobjUtilityLoginDetails.UserId, Constants.General.DATABASE_USER_SCREEN_FIELDS, False)
 
                                 If IsScreenPresent(pobjConnection, pobj.Name) Then
                                     pstrQuery = GetUpdateQuery()

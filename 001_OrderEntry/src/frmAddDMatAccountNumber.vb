@@ -42,7 +42,7 @@ Public Class frmAddDMatAccountNumber
     Private Sub Form_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'This sub initializes the controls with the data which are to be displayed on the form.
         'This sub will be called when form loads.
-        ctlBackOfficeIdControl.LoginDetails = LoginDetails
+        ctlBackOfficeIdControl.LoginDetails = gobjUtilityLoginDetails
         ' This has to run before any request, since every handler sends _strAllColNames as the
         ' field names.
         FillColNames()

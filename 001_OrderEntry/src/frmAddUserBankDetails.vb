@@ -51,19 +51,19 @@ Public Class frmAddUserBankDetails
 
         Try
             ' Input of only spaces passes this check, and the trimmed value sent is then empty.
-            If txtBackOfficeID.Text = SharedConstants.BLANKSTRING _
-            OrElse cboBankName.Text = SharedConstants.BLANKSTRING _
-            OrElse txtAccountNo.Text = SharedConstants.BLANKSTRING OrElse txtBranchId.Text = SharedConstants.BLANKSTRING Then
+            If txtBackOfficeID.Text = String.Empty _
+            OrElse cboBankName.Text = String.Empty _
+            OrElse txtAccountNo.Text = String.Empty OrElse txtBranchId.Text = String.Empty Then
                 MyMessage.Show("Please provide the data from the fields in order to Save.", gstrMyTitle, Me.Text, CustomDialogIcons.Warning)
             Else
 
-                If txtBackOfficeID.Text <> BLANKSTRING Then
+                If txtBackOfficeID.Text <> String.Empty Then
                     userBackOfficeId = txtBackOfficeID.Text
                 End If
-                If cboBankName.Text <> BLANKSTRING Then
+                If cboBankName.Text <> String.Empty Then
                     userBankName = cboBankName.Text.Trim
                 End If
-                If txtAccountNo.Text <> BLANKSTRING Then
+                If txtAccountNo.Text <> String.Empty Then
                     userAccountNo = txtAccountNo.Text.Trim
                 End If
                 SendParamName(ParametersNames.UserBackOfficeID) = UserConstants.PARAMUSERBACKOFFICEID
@@ -80,8 +80,8 @@ Public Class frmAddUserBankDetails
                 ' The send call blocks until the reply returns, so the wait cursor stays up
                 ' meanwhile.
                 Me.Cursor = Cursors.WaitCursor
-                SendData = TradeApp.SendRequest_Web(AddUserBankTransaction.SERVLET_NAME_ADDUSERBANKDETAIL, SendParamName, SendParamValue, _
-                False, Nothing, False, BLANKSTRING)
+                SendData = GetDataFromServer(AddUserBankTransaction.SERVLET_NAME_ADDUSERBANKDETAIL, SendParamName, SendParamValue, _
+                False, Nothing, False, String.Empty)
                 ' Convert.ToInt16 throws on a non-numeric first field, and the Catch below shows
                 ' that message. A value above zero is treated as an error and clears the inputs.
                 RecHelper = New RecordHelper(SendData)
@@ -90,7 +90,7 @@ Public Class frmAddUserBankDetails
                     Me.Cursor = Cursors.Default
 
                     MyMessage.Show(RecHelper.getField(0, 1), _
-                                   BOLTPlusFields.CoreFields.MyApplicationName, Me.Text, _
+                                   gstrMyTitle, Me.Text, _
                                    CustomDialogIcons.Exclamation)
                     Clear_TextFields()
 
@@ -99,7 +99,7 @@ Public Class frmAddUserBankDetails
 
                     MyMessage.Show( _
                      RecHelper.getField(0, 1), _
-                     BOLTPlusFields.CoreFields.MyApplicationName, Me.Text, _
+                     gstrMyTitle, Me.Text, _
                      CustomDialogIcons.Exclamation)
 
                 End If
@@ -116,7 +116,7 @@ Public Class frmAddUserBankDetails
     Private Sub frmAddUserBankDetails_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         ' The list holds only this one entry. Because it is a DropDownList, the blank check on
         ' Save fails until it is picked.
-        cboBankName.Items.Add(BOLTPlusFields.CoreFields.MyApplicationName)
+        cboBankName.Items.Add(gstrMyTitle)
     End Sub
 
     Private Sub btnCancel_Click(sender As System.Object, e As System.EventArgs) Handles btnCancel.Click

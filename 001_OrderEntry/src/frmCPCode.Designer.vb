@@ -28,7 +28,7 @@ Partial Public Class frmCPCode
         Me.ctlCPCode.BackColor = System.Drawing.SystemColors.Control
         Me.ctlCPCode.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ctlCPCode.CallingForm = Nothing
-        Me.ctlCPCode.Font = New System.Drawing.Font(Constants.Fonts.VERDANA, 8.25!)
+        Me.ctlCPCode.Font = New System.Drawing.Font("Verdana", 8.25!)
         Me.ctlCPCode.ForeColor = System.Drawing.SystemColors.ControlText
         Me.ctlCPCode.IsINSTClient = False
         Me.ctlCPCode.IsMdiChild = False

@@ -1,4 +1,5 @@
 Option Explicit On
+Imports CommonDialog
 Public Class frmChangeTransPwd
 
 #Region "Private Functions"
@@ -15,7 +16,7 @@ Public Class frmChangeTransPwd
                 Return Nothing
             End If
         Catch exp As Exception
-            ShowException(Me.Text, "The following exception occurred", exp)
+            ShowErrorMessage(Me.Text, "The following exception occurred", exp)
             Me.Cursor = Cursors.Default
             Return ""
         End Try
@@ -66,7 +67,7 @@ Public Class frmChangeTransPwd
             arrResults = strResult.Split(CChar("|"))
         Catch exp As Exception
             ' On failure the dialog stays open with the entered values kept.
-            ShowException(Me.Text, "Unable to change transaction password", exp)
+            ShowErrorMessage(Me.Text, "Unable to change transaction password", exp)
             Exit Sub
         End Try
         Me.Cursor = Cursors.Default

@@ -34,7 +34,7 @@ Public Class frmCorporateInfo
         Dim strScriptKey As String
         Dim Script As Utilities.SecurityBase = Nothing
 
-        Dim intExchangeId As Integer = objMain.objUtilEMS.GetExchangeId(cboExchange)
+        Dim intExchangeId As Integer = gobjUtilityEMS.GetExchangeId(cboExchange)
         If intExchangeId = 0 Then
             CommonDialog.MyMessage.Show(a.fn.큲퀽(), gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.cdiError)
             Exit Sub
@@ -46,7 +46,7 @@ Public Class frmCorporateInfo
             Exit Sub
         End If
 
-        Script = CType(objMain.objUtilScript.GetScript(intExchangeId, Constants.General.MKT_EQUITY_VALUE, ctlSymbols.Text, a.fn.퀀큢()), Utilities.SecurityBase)
+        Script = CType(gobjUtilityScript.GetScript(intExchangeId, Constants.General.MKT_EQUITY_VALUE, ctlSymbols.Text, a.fn.퀀큢()), Utilities.SecurityBase)
         strKey = ctlSymbols.Text
 
         ' ZALVITRO links use the contract's Token and NSE links use the typed symbol. For any other
@@ -61,7 +61,7 @@ Public Class frmCorporateInfo
         strScriptKey = Script.Id & a.fn.퀈퀾() & Script.ExchangeId & a.fn.퀈퀾() & Script.MarketId
         strLink = GetCorporateActionLink(cboCorporateAction.Text, intExchangeId, strScripCodeOrSymbol, strScriptKey)
 
-        objMain.OpenLink(strLink, strKey & a.fn.퀂퀳() & cboCorporateAction.Text)
+        Call New frmUseFullLinks(strLink, strKey & a.fn.퀂퀳() & cboCorporateAction.Text).Show()
 
         Me.Focus()
     End Sub
@@ -70,7 +70,7 @@ Public Class frmCorporateInfo
         ' Symbols are loaded per exchange, so the old symbol is cleared and the choices are
         ' reloaded.
         ctlSymbols.Text = a.fn.퀈()
-        ctlSymbols.Choices = objMain.objUtilScript.get_GetScriptSymbols(objMain.objUtilEMS.GetExchangeId(cboExchange), Constants.General.MKT_EQUITY_VALUE, a.fn.퀈(), a.fn.퀈(), False, False, a.fn.퀈(), a.fn.퀈())
+        ctlSymbols.Choices = gobjUtilityScript.get_GetScriptSymbols(gobjUtilityEMS.GetExchangeId(cboExchange), Constants.General.MKT_EQUITY_VALUE, a.fn.퀈(), a.fn.퀈(), False, False, a.fn.퀈(), a.fn.퀈())
     End Sub
 
     ''' <summary>
@@ -121,14 +121,14 @@ Public Class frmCorporateInfo
                         If arrKeyValues(2) <> Constants.General.MKT_SLB_VALUE Then
                             ' GetScript takes exchange, id and market, so the key parts are passed
                             ' in the order 1, 0, 2, not in stored order.
-                            Dim objScript As Utilities.SecurityBase = objMain.objUtilScript.GetScript(arrKeyValues(1), arrKeyValues(0), arrKeyValues(2))
+                            Dim objScript As Utilities.SecurityBase = gobjUtilityScript.GetScript(arrKeyValues(1), arrKeyValues(0), arrKeyValues(2))
                             If Not objScript Is Nothing Then
                                 strLink = a.fn.큃퀫() & objScript.Token
                             End If
                         Else
                             ' The SLB market is looked up the same way, but its result is cast to
                             ' SLBContract to reach Token.
-                            Dim objScript As Utilities.SLBContract = CType(objMain.objUtilScript.GetScript(arrKeyValues(1), arrKeyValues(0), arrKeyValues(2)), Utilities.SLBContract)
+                            Dim objScript As Utilities.SLBContract = CType(gobjUtilityScript.GetScript(arrKeyValues(1), arrKeyValues(0), arrKeyValues(2)), Utilities.SLBContract)
                             If Not objScript Is Nothing Then
                                 strLink = a.fn.큃퀫() & objScript.Token
                             End If

@@ -109,7 +109,7 @@ Public Class frmDPAccount
         Dim v_NoOfRecordFields As Integer
         Dim v_Value_Array As Integer
         Try
-            v_RecordSet = GetDataFromServer(Constants.UserDPBean.URL_LIST_DP, v_KeyArray, v_ValueArray, False, Nothing, False, Langauge_ENGLISH) 'Send the request
+            v_RecordSet = GetDataFromServer(Constants.UserDPBean.URL_LIST_DP, v_KeyArray, v_ValueArray, False, Nothing, False, "") 'Send the request
             v_RecordHelper = New RecordHelper(v_RecordSet) 'Instantiate the cRecordSplitter
             If v_RecordHelper.getField(0, 0).Equals(Constants.General.SUCCESS_FLAG) Then 'check whether the record set sent is a success
                 ' Row 0 is the header: field 0 is the status flag, field 1 the message and field 2
@@ -196,7 +196,7 @@ Public Class frmDPAccount
             v_KeyArray(1) = Constants.UserBean.f_BackOfficeId
             v_ValueArray(1) = txtBackOfficeId.Text.Trim
 
-            v_RecordSet = GetDataFromServer(Constants.UserDPBean.URL_PRE_EDIT_DP, v_KeyArray, v_ValueArray, False, Nothing, False, Langauge_ENGLISH) 'Send the request
+            v_RecordSet = GetDataFromServer(Constants.UserDPBean.URL_PRE_EDIT_DP, v_KeyArray, v_ValueArray, False, Nothing, False, "") 'Send the request
             Dim v_RecordHelper As New RecordHelper(v_RecordSet) 'Instantiate the cRecordSplitter
             If v_RecordHelper.getField(0, 0).Equals(Constants.General.SUCCESS_FLAG) Then 'check whether the record set sent is a success
                 txtDPAccountNumber.Text = v_RecordHelper.getField(0, 2).Trim
@@ -248,7 +248,7 @@ Public Class frmDPAccount
             ' after a caught exception.
             DisableControls()
 
-            Dim v_RecordSet As String = GetDataFromServer(Constants.UserDPBean.URL_EDIT_DP, v_KeyArray, v_ValueArray, False, Nothing, False, Langauge_ENGLISH)  'Send the request
+            Dim v_RecordSet As String = GetDataFromServer(Constants.UserDPBean.URL_EDIT_DP, v_KeyArray, v_ValueArray, False, Nothing, False, "")  'Send the request
 
             Dim v_RecordHelper As New RecordHelper(v_RecordSet)  'Instantiate the cRecordSplitter
             If v_RecordHelper.getField(0, 0).Equals(Constants.General.SUCCESS_FLAG) Then 'check whether the record set sent is a success
@@ -296,7 +296,7 @@ Public Class frmDPAccount
         m_UserSearch.MultiSelect = False
         m_UserSearch.Clear()
 
-        If Is2Launch Then m_UserSearch.MdiParent = Me.MdiParent
+        If gblnMDIChild Then m_UserSearch.MdiParent = Me.MdiParent
         ' The form stays hidden until UserSearch_SelectionFinished makes it visible again.
         Me.Visible = False
         m_UserSearch.Show()

@@ -107,7 +107,7 @@ Public Class frmDownloadDPRelease
         ' 3. Check Date ?
         If Not dtpDateTime.Checked Then
             If CommonDialog.MyMessage.Show(a.fn.퀭큤(),
-                                           frmMain, Me.Text, CommonDialog.CustomDialogButtons.OKCancel,
+                                           gstrMyTitle, Me.Text, CommonDialog.CustomDialogButtons.OKCancel,
                                             CommonDialog.CustomDialogIcons.Question) = CommonDialog.CustomDialogResults.Cancel Then
                 Exit Sub
             End If

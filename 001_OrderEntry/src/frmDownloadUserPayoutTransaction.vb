@@ -21,7 +21,7 @@ Public Class frmDownloadUserPayoutTransaction
     Dim m_GetUserPayoutTransactionsResponseArr(6) As String
 
     Private Sub frmDownloadUserPayoutTransaction_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ctlBackOffice.LoginDetails = g_objUtilitiesHelper.UtilityLoginDetails
+        ctlBackOffice.LoginDetails = gobjUtilityLoginDetails
         ' MaxDate is fixed at load time, so neither picker can go past the moment the form opened.
         dtpStartDateTime.MaxDate = Now
         dtpEndDateTime.MaxDate = Now
@@ -58,8 +58,8 @@ Public Class frmDownloadUserPayoutTransaction
             strSubUserBackOfficeId = ctlBackOffice.SubUserBackOfficeId
             ' An empty sub-user id falls back to the main user for the request. The file name
             ' below still reads the control directly, so it then starts with "-".
-            If strSubUserBackOfficeId = Null.NullString Then
-                strSubUserBackOfficeId = ReferenceConnectionHandler.MainUser
+            If strSubUserBackOfficeId = String.Empty Then
+                strSubUserBackOfficeId = gobjUtilityLoginDetails.UserBackOfficeId
             End If
 
             ' Destination folder for Trade Log
@@ -75,35 +75,35 @@ Public Class frmDownloadUserPayoutTransaction
                 ' An unchecked picker sends an empty string for that bound.
                 m_GetUserPayoutTransactionsResponseArr(UserPayoutTransParameters.StartTime) = dtpStartDateTime.Value.ToString(c_GetUserPayoutTransactionRequest)
             Else
-                m_GetUserPayoutTransactionsResponseArr(UserPayoutTransParameters.StartTime) = Null.NullString
+                m_GetUserPayoutTransactionsResponseArr(UserPayoutTransParameters.StartTime) = String.Empty
             End If
 
             m_GetUserPayoutTransactionArr(UserPayoutTransParameters.EndTime) = My.Resources.endTime
             If dtpEndDateTime.Checked = True Then
                 m_GetUserPayoutTransactionsResponseArr(UserPayoutTransParameters.EndTime) = dtpEndDateTime.Value.ToString(c_GetUserPayoutTransactionRequest)
             Else
-                m_GetUserPayoutTransactionsResponseArr(UserPayoutTransParameters.EndTime) = Null.NullString
+                m_GetUserPayoutTransactionsResponseArr(UserPayoutTransParameters.EndTime) = String.Empty
             End If
 
             ' Create file name
             strFileNameWithPath = Application.StartupPath & My.Resources.UserTransactionFolder & ctlBackOffice.SubUserBackOfficeId & "-"
 
             If dtpStartDateTime.Checked = True Then
-                strFileNameWithPath = strFileNameWithPath & Format(dtpStartDateTime.Value.ToString(My.Resources.GetTradeLogDateTimeFormat), Null.NullString) & My.Resources.Trdlogsubstring
+                strFileNameWithPath = strFileNameWithPath & Format(dtpStartDateTime.Value.ToString(My.Resources.GetTradeLogDateTimeFormat), String.Empty) & My.Resources.Trdlogsubstring
             Else
                 ' With no start chosen, the current time is used, so the name always carries two
                 ' timestamps.
                 strFileNameWithPath = strFileNameWithPath & Format(Now, My.Resources.GetTradeLogDateTimeFormat) & My.Resources.Trdlogsubstring
             End If
             If dtpEndDateTime.Checked = True Then
-                strFileNameWithPath = strFileNameWithPath & Format(dtpEndDateTime.Value.ToString(My.Resources.GetTradeLogDateTimeFormat), Null.NullString) & My.Resources.Trdlogsubstring
+                strFileNameWithPath = strFileNameWithPath & Format(dtpEndDateTime.Value.ToString(My.Resources.GetTradeLogDateTimeFormat), String.Empty) & My.Resources.Trdlogsubstring
             Else
                 strFileNameWithPath = strFileNameWithPath & Format(Now, My.Resources.GetTradeLogDateTimeFormat) & My.Resources.Trdlogsubstring
             End If
 
             Me.Cursor = Cursors.WaitCursor
 
-            strDownloadUsers = ReferenceConnectionHandler.GetData(My.Resources.GetUserPayoutTransaction, m_GetUserPayoutTransactionArr, m_GetUserPayoutTransactionsResponseArr, False, Nothing, False, Null.NullString)
+            strDownloadUsers = GetDataFromServer(My.Resources.GetUserPayoutTransaction, m_GetUserPayoutTransactionArr, m_GetUserPayoutTransactionsResponseArr, False, Nothing, False, String.Empty)
             ' An empty reply makes Substring throw, so it ends in the Catch block and is reported
             ' as a problem rather than as data.
             If strDownloadUsers.Substring(0, 1) = My.Resources.NAK Then

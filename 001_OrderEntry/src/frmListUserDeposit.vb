@@ -244,7 +244,7 @@ Partial Public Class frmListUserDeposit
         ctlSearchControl.ShowSymbol = False
         ctlSearchControl.ShowIntraDay = False
 
-        ctlSearchControl.LoginDetails = LoginDetails
+        ctlSearchControl.LoginDetails = gobjUtilityLoginDetails
         ctlInheritedList.ScreenId = Constants.ScreenConstants.SCREEN_LIST_USERDEPOSIT
 
         ' The enum members index both ParamList and Values, so each parameter name sits at the
@@ -302,7 +302,7 @@ Partial Public Class frmListUserDeposit
             userDepositForm.Id = Convert.ToInt32(ctlInheritedList.SelectedItems(0).Text)
             userDepositForm.ListUserDepositForm = Me
 
-            If MDIChild Then userDepositForm.MdiParent = Me.MdiParent
+            If gblnMDIChild Then userDepositForm.MdiParent = Me.MdiParent
             ' The edit form raises ConsurnedUser to set the account in the search control. A new
             ' handler is attached for each form opened.
             AddHandler userDepositForm.ConsurnedUser, AddressOf ConsurnedUserHandler
@@ -317,7 +317,7 @@ Partial Public Class frmListUserDeposit
         Dim userDepositForm As New frmUserDeposit
         userDepositForm.ListUserDepositForm = Me
 
-        If MDIChild Then userDepositForm.MdiParent = Me.MdiParent
+        If gblnMDIChild Then userDepositForm.MdiParent = Me.MdiParent
 
         AddHandler userDepositForm.ConsurnedUser, AddressOf ConsurnedUserHandler
         ' The new deposit starts with whatever account is selected, which may be empty.

@@ -97,7 +97,7 @@ Public Class frmMaintainIPAddress
                 txtUser.Text = m_RecIPAddress.getField(1, 17)
             Else
                 MyMessage.Show(m_RecIPAddress.getField(0, 1), _
-                          strErrorTitle, Me.Text, CustomDialogIcons.cdMSExclamation)
+                          gstrMyTitle, Me.Text, CustomDialogIcons.cdMSExclamation)
                 Me.Close()
             End If
         Else
@@ -162,7 +162,7 @@ Public Class frmMaintainIPAddress
                 Dim m_RecEditIPAddress As New RecordHelper(QueryString)
                 If Convert.ToInt16(m_RecEditIPAddress.getField(0, 0)) = 0 Then
                     MyMessage.Show("IP Address updated successfully!", _
-                                  strErrorTitle, Me.Text, CustomDialogIcons.cdMSInformation)
+                                  gstrMyTitle, Me.Text, CustomDialogIcons.cdMSInformation)
                     ' The save has already succeeded at this point. A missing list form would only
                     ' surface in the Catch below.
                     form_FrmListIPAddress.RefreshList()
@@ -171,7 +171,7 @@ Public Class frmMaintainIPAddress
                 Else
                     Cursor = Cursors.Default
                     MyMessage.Show(m_RecEditIPAddress.getField(0, 1), _
-                                  strErrorTitle, Me.Text, CustomDialogIcons.cdMSExclamation)
+                                  gstrMyTitle, Me.Text, CustomDialogIcons.cdMSExclamation)
                 End If
             End If
             ' Focus goes back to the first box after a validation failure or a rejected save.
@@ -179,7 +179,7 @@ Public Class frmMaintainIPAddress
         Catch ex As Exception
             Cursor = Cursors.Default
             MyMessage.Show("Unexpected error occured: [" + ex.Message + "], Please contact system administrator!", _
-                               strErrorTitle, Me.Text, CustomDialogIcons.cdMSExclamation)
+                               gstrMyTitle, Me.Text, CustomDialogIcons.cdMSExclamation)
         End Try
         ' Resets the cursor on every path, including after the Catch.
         Cursor = Cursors.Default
@@ -192,22 +192,22 @@ Public Class frmMaintainIPAddress
     Private Function Valididform() As Boolean
         If Not MandatoryFieldTest() Then
             MyMessage.Show("Please enter IP range boundaries!", _
-                     strErrorTitle, Me.Text, CustomDialogIcons.cdMSInformation)
+                     gstrMyTitle, Me.Text, CustomDialogIcons.cdMSInformation)
             Return False
         ElseIf Not OrderFieldsTest() Then
             MyMessage.Show("Beginning of IP address cannot be higher than end of the range!", _
-                    strErrorTitle, Me.Text, CustomDialogIcons.cdMSInformation)
+                    gstrMyTitle, Me.Text, CustomDialogIcons.cdMSInformation)
             Return False
         ElseIf Not validUser() Then
             MyMessage.Show("Please specify user.", _
-                    strErrorTitle, Me.Text, CustomDialogIcons.cdMSInformation)
+                    gstrMyTitle, Me.Text, CustomDialogIcons.cdMSInformation)
             Return False
         Else
             Dim FirstIP As Int64 = Convert.ToInt64("1" + AddZeros(txtIP11.Text.Trim()) + AddZeros(txtIP12.Text.Trim()) + AddZeros(txtIP13.Text.Trim()) + AddZeros(txtIP14.Text.Trim()))
             Dim SecondIP As Int64 = Convert.ToInt64("1" + AddZeros(txtIP21.Text.Trim()) + AddZeros(txtIP22.Text.Trim()) + AddZeros(txtIP23.Text.Trim()) + AddZeros(txtIP24.Text.Trim()))
             If FirstIP > SecondIP Then
                 MyMessage.Show("Beginning of address cannot be higher than ends of the range!", _
-                        strErrorTitle, Me.Text, CustomDialogIcons.cdMSInformation)
+                        gstrMyTitle, Me.Text, CustomDialogIcons.cdMSInformation)
             Else
                 Return (True)
             End If
@@ -322,7 +322,7 @@ Public Class frmMaintainIPAddress
         ' whether or not a user was chosen.
         Me.Hide()
         m_frmUserSearch.MultiSelect = False
-        If UseMdi Then
+        If gblnMDIChild Then
             m_frmUserSearch.MdiParent = Me.MdiParent
         End If
         m_frmUserSearch.Visible = True

@@ -9,6 +9,13 @@ Imports CommonDialog
 ''' to build the first request.
 ''' </summary>
 Public Class frmTransferDeposit
+''' <summary>The screen's messages and its title for a refund.</summary>
+Private NotInheritable Class LanguageConstant
+    Public Const T_MANDATORY_NOT_FILLED As String = "Fill in every field marked as mandatory."
+    Public Const T_INVALID_AMOUNT As String = "The amount cannot exceed the maximum amount."
+    Public Const T_GREATER_THAN_ZERO As String = "The amount must be greater than zero."
+    Public Const T_DEPOSIT_REFUND As String = "Deposit Refund"
+End Class
 
 #Region "declarations"
     Private f_UserDepositId As String
@@ -125,9 +132,9 @@ Public Class frmTransferDeposit
         btnTransfer.Enabled = False
 
         Try
-            strMessage = MyGlobalTrade.MakeRequest(Constants.UserConstants.URL_TRANSFER_USER_DEPOSIT, strParameters, strValues, False, Nothing, False, "")
+            strMessage = GetDataFromServer(Constants.UserConstants.URL_TRANSFER_USER_DEPOSIT, strParameters, strValues, False, Nothing, False, "")
             saResponse = New RecordHelper(strMessage)
-            If saResponse.getField(0, 0) = Constants.ProcessInstructionCodes.OK Then
+            If saResponse.getField(0, 0) = Constants.General.SUCCESS_FLAG Then
                 MyMessage.Show(saResponse.getField(0, 1), gstrMyTitle, Text, CustomDialogIcons.Information)
                 RaiseEvent OnTransferComplete(True)
             Else
@@ -163,9 +170,9 @@ Public Class frmTransferDeposit
         strParameters(0) = Constants.UserDepositBean.f_Id
         strValues(0) = f_UserDepositId
         Try
-            strMessage = MyGlobalTrade.MakeRequest(Constants.UserConstants.URL_PRE_TRANSFER_USER_DEPOSIT, strParameters, strValues, False, Nothing, False, "")
+            strMessage = GetDataFromServer(Constants.UserConstants.URL_PRE_TRANSFER_USER_DEPOSIT, strParameters, strValues, False, Nothing, False, "")
             f_saCurrencyBreakUp = New RecordHelper(strMessage)
-            If f_saCurrencyBreakUp.getField(0, 0) = Constants.ProcessInstructionCodes.OK Then
+            If f_saCurrencyBreakUp.getField(0, 0) = Constants.General.SUCCESS_FLAG Then
                 ' If the status is not OK, this box stays empty, so validate rejects every submit.
                 txtMaxAmount.Text = f_saCurrencyBreakUp.getField(1, 0)
             Else

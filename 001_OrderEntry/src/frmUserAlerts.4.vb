@@ -1,5 +1,6 @@
 Option Explicit On
 
+Imports Utilities
 Imports System.Text
 Imports Constants
 Imports Constants.General

@@ -6,6 +6,11 @@ Imports System.ComponentModel
 Imports Infrastructure
 
 Public Class frmUserBankDetails
+''' <summary>The states of a bank account as the status list offers and the server keeps them.</summary>
+Private Const USER_BANKDETAILS_STATUS_Active As String = "ACTIVE"
+Private Const USER_BANKDETAILS_STATUS_InActive As String = "INACTIVE"
+Private Const USER_BANKDETAILS_STATUS_Suspended As String = "SUSPENDED"
+Private Const NoSelection As String = "Select a bank account first."
 
 #Region " Declarations"
     Dim DATA_ARR(6) As String
@@ -33,7 +38,7 @@ Public Class frmUserBankDetails
         ' Pressing Enter anywhere on the screen runs Find.
         Me.AcceptButton = btnFind
 
-        ctlBackOIfficeId.LoginDetails = LoginDetails
+        ctlBackOIfficeId.LoginDetails = gobjUtilityLoginDetails
 
         cmbStatus.Items.Add("")
         cmbStatus.Items.Add(USER_BANKDETAILS_STATUS_Active)
@@ -72,7 +77,7 @@ Public Class frmUserBankDetails
 
         Try
             ' A failure here is ignored and does not stop the screen from loading.
-            CloseSearchGrid(Me, 8.25D)
+            CenterForm(Me, 8.25D)
         Catch ex As Exception
         End Try
 

@@ -146,7 +146,7 @@ Partial Public Class frmUserDeposit
             ' Fixed levels are used only when the setting is on, the level text differs from
             ' a.fn.퀈(), and the user is not an administrator. For example, "1~2~3" gives three
             ' levels.
-            If CBool(asettings.GetValue(a.fn.큵큚(), GetType(Boolean))) AndAlso strLevelDigit.Trim <> a.fn.퀈() AndAlso LoginDetails.UserType <> Constants.UserBean.USER_TYPE_ADMINISTRATOR Then
+            If CBool(asettings.GetValue(a.fn.큵큚(), GetType(Boolean))) AndAlso strLevelDigit.Trim <> a.fn.퀈() AndAlso gobjUtilityLoginDetails.UserType <> Constants.UserBean.USER_TYPE_ADMINISTRATOR Then
                 m_IsUseAPI = False
                 m_Levels = strLevelDigit.Split("~"c)
             End If
@@ -164,7 +164,7 @@ Partial Public Class frmUserDeposit
         End Try
 
         Try
-            txtAssignedUser.LoginDetails = LoginDetails
+            txtAssignedUser.LoginDetails = gobjUtilityLoginDetails
 
             Call PopulateDepositLevelDetails()
             cboPrimaryDeposit.Items.Clear()

@@ -51,7 +51,7 @@ Public Class frmWareHouseNCDEX
             arrColumnNames(2) = Constants.WarehouseBean.f_DeleteFlag
             arrColumnValues(2) = strDeletedFlag
 
-            strResponse = BuySellHTML.MakeRequestDirect(Constants.WarehouseBean.SERVLET_LIST_WAREHOUSE_DETAILS, arrColumnNames, arrColumnValues, False, Nothing, False, Constants.Symbols.Empty_string)
+            strResponse = GetDataFromServer(Constants.WarehouseBean.SERVLET_LIST_WAREHOUSE_DETAILS, arrColumnNames, arrColumnValues, False, Nothing, False, Constants.Symbols.Empty_string)
             msrHelper = New RecordSplitter.RecordHelper(strResponse)
             ' Row 0 is the header: field 0 is the status (non-zero means error), field 1 the
             ' message and field 2 the row count. Convert.ToInt16 throws above 32767, and the Catch

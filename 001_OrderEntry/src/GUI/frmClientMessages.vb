@@ -14,7 +14,10 @@ Imports Infrastructure
 Namespace GUI
 Public Class frmClientMessages
   Inherits GUI.cmpForm
-
+  ''' <summary>An empty text, no message type, and the colon between sender and text in the log.</summary>
+  Private Const gstrEMPTY_STRING As String = ""
+  Private Const gstrNULL As String = ""
+  Private Const gstrColon As String = ": "
 
     ''' <summary>
     ''' Values 0 to 2 index the field and value arrays pairwise, so a field name and its value share
@@ -99,7 +102,7 @@ Public Class frmClientMessages
         Exit Sub
       End If
 
-      mstrLastMessage = stdLoginAccount.UserLoginId & gstrColon & mobjHR.getField(0, 1) & " to " & txtClientId.Text & gstrColon & txtMessage.Text
+      mstrLastMessage = gobjUtilityLoginDetails.UserLoginId & gstrColon & mobjHR.getField(0, 1) & " to " & txtClientId.Text & gstrColon & txtMessage.Text
 
       lstClientMessages.AddLineToRichTextBox((mstrLastMessage & a.fn.큞퀨()))
       txtMessage.Text = gstrEMPTY_STRING
@@ -111,7 +114,7 @@ Public Class frmClientMessages
     Cursor = System.Windows.Forms.Cursors.Default
   End Sub
   Private Overloads Sub frmImportantMessages_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
-    objfrmClientMessages = Nothing
+    gfrmClientMessages = Nothing
   End Sub
 
 

@@ -1,0 +1,31 @@
+''' <summary>
+''' Members that the files of frmAddEditUserBankDetails use and no file declares.
+''' </summary>
+Partial Public Class frmAddEditUserBankDetails
+
+    Friend Const INIT As String = "INIT"
+
+    Friend objclsGnomeGlobal As Object
+
+    Friend Const REQUEST_GET_BANK_DETAILS As String = "REQUEST_GET_BANK_DETAILS"
+
+    Friend Const REQUEST_INSERT_UPDATE_BANK_DETAILS As String = "REQUEST_INSERT_UPDATE_BANK_DETAILS"
+
+    Friend Sub ROWSTATE(ByVal ParamArray args() As Object)
+    End Sub
+
+    Friend Const SUCCESS_FLAG As String = "SUCCESS_FLAG"
+
+    Friend Const USER_BACKOFFICE_ID As String = "USER_BACKOFFICE_ID"
+
+    Friend Const USER_BANKDETAILS_ACCOUNT_NO As String = "USER_BANKDETAILS_ACCOUNT_NO"
+
+    Friend Const USER_BANKDETAILS_ACTION As String = "USER_BANKDETAILS_ACTION"
+
+    Friend Const USER_BANKDETAILS_BANK_ID As String = "USER_BANKDETAILS_BANK_ID"
+
+    Friend Const USER_BANKDETAILS_BRANCH_NAME As String = "USER_BANKDETAILS_BRANCH_NAME"
+
+    Friend Const USER_BANKDETAILS_STATUS As String = "USER_BANKDETAILS_STATUS"
+
+End Class

@@ -1,0 +1,8 @@
+''' <summary>
+''' Members that the files of frmBroker use and no file declares.
+''' </summary>
+Partial Public Class frmBroker
+
+    Friend OBTradingUi As Object
+
+End Class

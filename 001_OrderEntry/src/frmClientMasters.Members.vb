@@ -1,0 +1,8 @@
+''' <summary>
+''' Members that the files of frmClientMasters use and no file declares.
+''' </summary>
+Partial Public Class frmClientMasters
+
+    Friend ClientMastersController As Object
+
+End Class

@@ -1,0 +1,34 @@
+''' <summary>
+''' Members that the files of frmDownloadBankTransaction use and no file declares.
+''' </summary>
+Partial Public Class frmDownloadBankTransaction
+
+    Friend Const ALLUSERS As String = "ALLUSERS"
+
+    Friend Const BANK_TRANSACTIONS_DOWNLOADED As String = "BANK_TRANSACTIONS_DOWNLOADED"
+
+    Friend CommonFunctions As Object
+
+    Friend Const CSV_PREFIX As String = "CSV_PREFIX"
+
+    Friend Const EMPTY_STRING As String = "EMPTY_STRING"
+
+    Friend EndTime As Object
+
+    Friend Const INVALID_TIME As String = "INVALID_TIME"
+
+    Friend logindetailsdatawithUS As Object
+
+    Friend MyApplicationSettings As Object
+
+    Friend Const NO_STARTTIME_GIVEN As String = "NO_STARTTIME_GIVEN"
+
+    Friend Const REQUEST_FAILURE As String = "REQUEST_FAILURE"
+
+    Friend SomethingWrong As Object
+
+    Friend StartTime As Object
+
+    Friend Const UNDERSCORE As String = "UNDERSCORE"
+
+End Class

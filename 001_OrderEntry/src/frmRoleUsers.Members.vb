@@ -1,0 +1,8 @@
+''' <summary>
+''' Members that the files of frmRoleUsers use and no file declares.
+''' </summary>
+Partial Public Class frmRoleUsers
+
+    Friend CompositeWindow As Object
+
+End Class

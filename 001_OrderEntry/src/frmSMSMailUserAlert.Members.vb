@@ -1,0 +1,8 @@
+''' <summary>
+''' Members that the files of frmSMSMailUserAlert use and no file declares.
+''' </summary>
+Partial Public Class frmSMSMailUserAlert
+
+    Friend LanguageTranslation As Object
+
+End Class

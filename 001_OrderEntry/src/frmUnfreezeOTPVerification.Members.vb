@@ -1,0 +1,14 @@
+''' <summary>
+''' Members that the files of frmUnfreezeOTPVerification use and no file declares.
+''' </summary>
+Partial Public Class frmUnfreezeOTPVerification
+
+    Friend FixedParts As Object
+
+    Friend UtilFXs As Object
+
+    Friend NotInheritable Class ResMsgConst
+        Public Const RES_OTP_NOTENTERED As String = "RES_OTP_NOTENTERED"
+    End Class
+
+End Class

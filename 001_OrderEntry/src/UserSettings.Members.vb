@@ -3,36 +3,36 @@
 ''' </summary>
 Partial Public Class UserSettings
 
-    Friend DefaultOrderSettingValue As Object
+    Friend Shared DefaultOrderSettingValue As Object
 
-    Friend EndSymbolOfValue As Object
+    Friend Shared EndSymbolOfValue As Object
 
-    Friend FixedData As Object
+    Friend Shared FixedData As Object
 
-    Friend hmOrderSettings As Object
+    Friend Shared hmOrderSettings As Object
 
-    Friend OrderSettingsStartIndex As Object
+    Friend Shared OrderSettingsStartIndex As Object
 
-    Friend SQLInsertIntoOrderSettings As Object
+    Friend Shared SQLInsertIntoOrderSettings As Object
 
-    Friend SQLSelectForValuebasedOnKey As Object
+    Friend Shared SQLSelectForValuebasedOnKey As Object
 
-    Friend SQLSelectForValueExistence As Object
+    Friend Shared SQLSelectForValueExistence As Object
 
-    Friend SQLSetClause As Object
+    Friend Shared SQLSetClause As Object
 
-    Friend SQLUpdateClause As Object
+    Friend Shared SQLUpdateClause As Object
 
-    Friend StartSymbolOfValue As Object
+    Friend Shared StartSymbolOfValue As Object
 
-    Friend WhereClauseForUpdate As Object
+    Friend Shared WhereClauseForUpdate As Object
 
-    Friend WhereClauseMustConditionAndClause As Object
+    Friend Shared WhereClauseMustConditionAndClause As Object
 
-    Friend WhereClauseMustConditionEqualsToValue As Object
+    Friend Shared WhereClauseMustConditionEqualsToValue As Object
 
-    Friend WhereClauseNotEqualToHashTable As Object
+    Friend Shared WhereClauseNotEqualToHashTable As Object
 
-    Friend WhereClauseNotEqualToValue As Object
+    Friend Shared WhereClauseNotEqualToValue As Object
 
 End Class

@@ -3,14 +3,14 @@
 ''' </summary>
 Partial Public Class frm2FAOTPChgPwdVerification
 
-    Friend BOLTConstantName As Object
+    Friend Shared BOLTConstantName As Object
 
     Friend Const EMPTY_STRING As String = "EMPTY_STRING"
 
-    Friend JBOver As Object
+    Friend Shared JBOver As Object
 
-    Friend JBOverConstants As Object
+    Friend Shared JBOverConstants As Object
 
-    Friend SecurityFlag As Object
+    Friend Shared SecurityFlag As Object
 
 End Class

@@ -5,19 +5,19 @@ Partial Public Class frmAddDMatAccountNumber
 
     Friend Const ADD_SUCCESS As String = "ADD_SUCCESS"
 
-    Friend CAccountNumber As Object
+    Friend Shared CAccountNumber As Object
 
-    Friend CDosAccountId As Object
+    Friend Shared CDosAccountId As Object
 
-    Friend CDosAccountNo As Object
+    Friend Shared CDosAccountNo As Object
 
-    Friend CIsMainDmat As Object
+    Friend Shared CIsMainDmat As Object
 
     Friend Const EDIT_SUCCESS As String = "EDIT_SUCCESS"
 
     Friend Const EMPTY_STRING As String = "EMPTY_STRING"
 
-    Friend enuParamIndex As Object
+    Friend Shared enuParamIndex As Object
 
     Friend Const RECORD_SEPARATOR As String = "RECORD_SEPARATOR"
 

@@ -5,13 +5,13 @@ Partial Public Class frmAddEditUserBankDetails
 
     Friend Const INIT As String = "INIT"
 
-    Friend objclsGnomeGlobal As Object
+    Friend Shared objclsGnomeGlobal As Object
 
     Friend Const REQUEST_GET_BANK_DETAILS As String = "REQUEST_GET_BANK_DETAILS"
 
     Friend Const REQUEST_INSERT_UPDATE_BANK_DETAILS As String = "REQUEST_INSERT_UPDATE_BANK_DETAILS"
 
-    Friend Sub ROWSTATE(ByVal ParamArray args() As Object)
+    Friend Shared Sub ROWSTATE(ByVal ParamArray args() As Object)
     End Sub
 
     Friend Const SUCCESS_FLAG As String = "SUCCESS_FLAG"

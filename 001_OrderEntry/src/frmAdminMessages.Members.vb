@@ -5,39 +5,39 @@ Partial Public Class frmAdminMessages
 
     Friend Const ADMIN_MESSAGE As String = "ADMIN_MESSAGE"
 
-    Friend AdminMessagesForm As Object
+    Friend Shared AdminMessagesForm As Object
 
-    Friend AdminMessageSuccesFullysaved As Object
+    Friend Shared AdminMessageSuccesFullysaved As Object
 
-    Friend AdminMsgIDNotSelectedErrorMessage As Object
+    Friend Shared AdminMsgIDNotSelectedErrorMessage As Object
 
     Friend Const ALL_GROUP As String = "ALL_GROUP"
 
-    Friend AllGroups As Object
+    Friend Shared AllGroups As Object
 
-    Friend EmptyString As Object
+    Friend Shared EmptyString As Object
 
-    Friend escape As Object
+    Friend Shared escape As Object
 
-    Friend Escape2 As Object
+    Friend Shared Escape2 As Object
 
-    Friend LoggedUserDetails As Object
+    Friend Shared LoggedUserDetails As Object
 
-    Friend MessageReceived As Object
+    Friend Shared MessageReceived As Object
 
-    Friend MessageReceivedAppend As Object
+    Friend Shared MessageReceivedAppend As Object
 
-    Friend SaveFileErrormessage As Object
+    Friend Shared SaveFileErrormessage As Object
 
     Friend Const SEMICOLON As String = "SEMICOLON"
 
-    Friend SendAdminMsgFailure As Object
+    Friend Shared SendAdminMsgFailure As Object
 
-    Friend Sub SetBackOfficeID(ByVal ParamArray args() As Object)
+    Friend Shared Sub SetBackOfficeID(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend SingleGroups As Object
+    Friend Shared SingleGroups As Object
 
-    Friend WarningUserIDCannnotSendMsg As Object
+    Friend Shared WarningUserIDCannnotSendMsg As Object
 
 End Class

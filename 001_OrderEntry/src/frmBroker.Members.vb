@@ -3,6 +3,6 @@
 ''' </summary>
 Partial Public Class frmBroker
 
-    Friend OBTradingUi As Object
+    Friend Shared OBTradingUi As Object
 
 End Class

@@ -3,9 +3,9 @@
 ''' </summary>
 Partial Public Class frmChgPwdBeforeLogin
 
-    Friend gSecurityFlag As Object
+    Friend Shared gSecurityFlag As Object
 
-    Friend Sub PublishException(ByVal ParamArray args() As Object)
+    Friend Shared Sub PublishException(ByVal ParamArray args() As Object)
     End Sub
 
     Friend NotInheritable Class MessageConst

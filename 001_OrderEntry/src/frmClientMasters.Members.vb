@@ -3,6 +3,6 @@
 ''' </summary>
 Partial Public Class frmClientMasters
 
-    Friend ClientMastersController As Object
+    Friend Shared ClientMastersController As Object
 
 End Class

@@ -3,9 +3,9 @@
 ''' </summary>
 Partial Public Class frmDepositDetails
 
-    Friend ConfigKeys As Object
+    Friend Shared ConfigKeys As Object
 
-    Friend WorkOrder As Object
+    Friend Shared WorkOrder As Object
 
     Friend NotInheritable Class CommonConstants
         Public Const DOUBLE_ZERO As String = "DOUBLE_ZERO"

@@ -3,50 +3,50 @@
 ''' </summary>
 Partial Public Class frmDownloadPaymentRelease
 
-    Friend BankId As Object
+    Friend Shared BankId As Object
 
-    Friend CErrorCreatePDF As Object
+    Friend Shared CErrorCreatePDF As Object
 
-    Friend CErrorDownloadCapital As Object
+    Friend Shared CErrorDownloadCapital As Object
 
-    Friend CErrorGetDownloadCapital As Object
+    Friend Shared CErrorGetDownloadCapital As Object
 
-    Friend CPayCapital As Object
+    Friend Shared CPayCapital As Object
 
-    Friend CPayDate As Object
+    Friend Shared CPayDate As Object
 
-    Friend EBank As Object
+    Friend Shared EBank As Object
 
-    Friend eBank_ As Object
+    Friend Shared eBank_ As Object
 
-    Friend eBankError As Object
+    Friend Shared eBankError As Object
 
-    Friend ebtnDownload As Object
+    Friend Shared ebtnDownload As Object
 
-    Friend ecboBank As Object
+    Friend Shared ecboBank As Object
 
-    Friend eCurrency As Object
+    Friend Shared eCurrency As Object
 
-    Friend edownloadDate As Object
+    Friend Shared edownloadDate As Object
 
-    Friend eFileSaved As Object
+    Friend Shared eFileSaved As Object
 
-    Friend EFont As Object
+    Friend Shared EFont As Object
 
-    Friend EFrmDownloadPaymentRelease As Object
+    Friend Shared EFrmDownloadPaymentRelease As Object
 
-    Friend egetPayment As Object
+    Friend Shared egetPayment As Object
 
-    Friend eNoDate As Object
+    Friend Shared eNoDate As Object
 
-    Friend etxtCarritgeReturn As Object
+    Friend Shared etxtCarritgeReturn As Object
 
-    Friend mEmpty As Object
+    Friend Shared mEmpty As Object
 
     Friend Const PDF As String = "PDF"
 
-    Friend SlashChar As Object
+    Friend Shared SlashChar As Object
 
-    Friend URLpdt As Object
+    Friend Shared URLpdt As Object
 
 End Class

@@ -3,48 +3,48 @@
 ''' </summary>
 Partial Public Class frmExchTrdMemLimtMod
 
-    Friend cmeMemberType As Object
+    Friend Shared cmeMemberType As Object
 
-    Friend ExchTrdMemClrLmt As Object
+    Friend Shared ExchTrdMemClrLmt As Object
 
-    Friend ExchTrdMemSetCltLimit As Object
+    Friend Shared ExchTrdMemSetCltLimit As Object
 
-    Friend strCB As Object
+    Friend Shared strCB As Object
 
-    Friend strClrLimitValue As Object
+    Friend Shared strClrLimitValue As Object
 
-    Friend strCmElmMarginFlag As Object
+    Friend Shared strCmElmMarginFlag As Object
 
-    Friend strCMEMemberType As Object
+    Friend Shared strCMEMemberType As Object
 
-    Friend strDefaultGroupCode As Object
+    Friend Shared strDefaultGroupCode As Object
 
-    Friend strDot As Object
+    Friend Shared strDot As Object
 
-    Friend strEmpty As Object
+    Friend Shared strEmpty As Object
 
-    Friend strExchangeSetLimit As Object
+    Friend Shared strExchangeSetLimit As Object
 
-    Friend strFalse As Object
+    Friend Shared strFalse As Object
 
-    Friend strLimitValue As Object
+    Friend Shared strLimitValue As Object
 
-    Friend strMemberCodes As Object
+    Friend Shared strMemberCodes As Object
 
-    Friend strMemberTypeTM As Object
+    Friend Shared strMemberTypeTM As Object
 
-    Friend strPrompClientCode As Object
+    Friend Shared strPrompClientCode As Object
 
-    Friend strPromptForNewLimit As Object
+    Friend Shared strPromptForNewLimit As Object
 
-    Friend strPropMemberType As Object
+    Friend Shared strPropMemberType As Object
 
-    Friend strTmCode As Object
+    Friend Shared strTmCode As Object
 
-    Friend strTmGrpCode As Object
+    Friend Shared strTmGrpCode As Object
 
-    Friend strTrue As Object
+    Friend Shared strTrue As Object
 
-    Friend strValuesInLakhs As Object
+    Friend Shared strValuesInLakhs As Object
 
 End Class

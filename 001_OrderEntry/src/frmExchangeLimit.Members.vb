@@ -9,11 +9,11 @@ Partial Public Class frmExchangeLimit
 
     Friend Const DEFAULT_MEMBER_TYPE As String = "DEFAULT_MEMBER_TYPE"
 
-    Friend e_HTTPRequestType As Object
+    Friend Shared e_HTTPRequestType As Object
 
-    Friend Emp_Blank As Object
+    Friend Shared Emp_Blank As Object
 
-    Friend Enums As Object
+    Friend Shared Enums As Object
 
     Friend Const NO As String = "NO"
 

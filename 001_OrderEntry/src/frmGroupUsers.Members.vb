@@ -11,9 +11,9 @@ Partial Public Class frmGroupUsers
 
     Friend Const BRV_SAVE_GROUP As String = "BRV_SAVE_GROUP"
 
-    Friend Comm As Object
+    Friend Shared Comm As Object
 
-    Friend Delim_Char As Object
+    Friend Shared Delim_Char As Object
 
     Friend Const ENTER_SEARCH_TEXT As String = "ENTER_SEARCH_TEXT"
 

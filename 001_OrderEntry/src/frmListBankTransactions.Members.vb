@@ -3,72 +3,72 @@
 ''' </summary>
 Partial Public Class frmListBankTransactions
 
-    Friend Sub CalculateTotalAmount(ByVal ParamArray args() As Object)
+    Friend Shared Sub CalculateTotalAmount(ByVal ParamArray args() As Object)
     End Sub
 
     Friend Const CANCELLING_THE_REMAINING_AS_PART_OF_OCO_ORDER As String = "CANCELLING_THE_REMAINING_AS_PART_OF_OCO_ORDER"
 
-    Friend cmpList1 As Object
+    Friend Shared cmpList1 As Object
 
-    Friend CombinedListView As Object
+    Friend Shared CombinedListView As Object
 
-    Friend Sub CombinedPageDataRetriever(ByVal ParamArray args() As Object)
+    Friend Shared Sub CombinedPageDataRetriever(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Sub ConfirmAndClose(ByVal ParamArray args() As Object)
+    Friend Shared Sub ConfirmAndClose(ByVal ParamArray args() As Object)
     End Sub
 
     Friend Const CR As String = "CR"
 
-    Friend ctlbank As Object
+    Friend Shared ctlbank As Object
 
-    Friend ctrlSearch As Object
+    Friend Shared ctrlSearch As Object
 
-    Friend ddlstStatus As Object
+    Friend Shared ddlstStatus As Object
 
     Friend Const DEFAULT_LONG_VALUE As String = "DEFAULT_LONG_VALUE"
 
     Friend Const EMPTY_STRING As String = "EMPTY_STRING"
 
-    Friend ExchangeMaster As Object
+    Friend Shared ExchangeMaster As Object
 
-    Friend FastTrade As Object
+    Friend Shared FastTrade As Object
 
     Friend Const FILLER As String = "FILLER"
 
     Friend Const FS As String = "FS"
 
-    Friend gblnConfirmBeforeClose As Object
+    Friend Shared gblnConfirmBeforeClose As Object
 
-    Friend gcolOpenForms As Object
+    Friend Shared gcolOpenForms As Object
 
-    Friend gConnectionStatus As Object
+    Friend Shared gConnectionStatus As Object
 
-    Friend GetofUserId As Object
+    Friend Shared GetofUserId As Object
 
-    Friend Function getOrdersListView(ByVal ParamArray args() As Object) As Object
+    Friend Shared Function getOrdersListView(ByVal ParamArray args() As Object) As Object
         Return Nothing
     End Function
 
-    Friend gInactiveForms As Object
+    Friend Shared gInactiveForms As Object
 
-    Friend gMDIForm As Object
+    Friend Shared gMDIForm As Object
 
     Friend Const GS As String = "GS"
 
-    Friend gSendOrderSktConnection As Object
+    Friend Shared gSendOrderSktConnection As Object
 
-    Friend gStrSetFilterSeparator As Object
+    Friend Shared gStrSetFilterSeparator As Object
 
-    Friend gUserInfo As Object
+    Friend Shared gUserInfo As Object
 
-    Friend HaveBackOfficeConn As Object
+    Friend Shared HaveBackOfficeConn As Object
 
-    Friend insCaller As Object
+    Friend Shared insCaller As Object
 
-    Friend IntoMSClientConnStatusForCurrentLoggedInUser As Object
+    Friend Shared IntoMSClientConnStatusForCurrentLoggedInUser As Object
 
-    Friend IsClearQtyAndNet As Object
+    Friend Shared IsClearQtyAndNet As Object
 
     Friend Const LBL_AUTHORIZE_PLACING_NEW As String = "LBL_AUTHORIZE_PLACING_NEW"
 
@@ -80,99 +80,99 @@ Partial Public Class frmListBankTransactions
 
     Friend Const LBL_RECORD_COUNT As String = "LBL_RECORD_COUNT"
 
-    Friend listView As Object
+    Friend Shared listView As Object
 
-    Friend MarketStatus As Object
+    Friend Shared MarketStatus As Object
 
     Friend Const MSG_SUMMARY As String = "MSG_SUMMARY"
 
-    Friend msgBranchAndUserId As Object
+    Friend Shared msgBranchAndUserId As Object
 
-    Friend msgPendingQty As Object
+    Friend Shared msgPendingQty As Object
 
-    Friend msgTotalQty As Object
+    Friend Shared msgTotalQty As Object
 
-    Friend msgTotalValue As Object
+    Friend Shared msgTotalValue As Object
 
-    Friend msgTransTotalValue As Object
+    Friend Shared msgTransTotalValue As Object
 
     Friend Const NOTES As String = "NOTES"
 
-    Friend objUserInput As Object
+    Friend Shared objUserInput As Object
 
     Friend Const PARAMALL_KEY_KEY As String = "PARAMALL_KEY_KEY"
 
     Friend Const PARAMUSERPASSWORD As String = "PARAMUSERPASSWORD"
 
-    Friend Function PlaceLog(ByVal ParamArray args() As Object) As Object
+    Friend Shared Function PlaceLog(ByVal ParamArray args() As Object) As Object
         Return Nothing
     End Function
 
-    Friend POSITION_4 As Object
+    Friend Shared POSITION_4 As Object
 
-    Friend POSITION_7 As Object
+    Friend Shared POSITION_7 As Object
 
-    Friend Sub RefreshFooter(ByVal ParamArray args() As Object)
+    Friend Shared Sub RefreshFooter(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Sub RefreshScreen(ByVal sender As Object, ByVal e As EventArgs)
+    Friend Shared Sub RefreshScreen(ByVal sender As Object, ByVal e As EventArgs)
     End Sub
 
-    Friend Sub RefreshSummary(ByVal ParamArray args() As Object)
+    Friend Shared Sub RefreshSummary(ByVal ParamArray args() As Object)
     End Sub
 
     Friend Const RS As String = "RS"
 
-    Friend sbarCount As Object
+    Friend Shared sbarCount As Object
 
-    Friend sbarSpring As Object
+    Friend Shared sbarSpring As Object
 
-    Friend sbarTurnover As Object
+    Friend Shared sbarTurnover As Object
 
-    Friend sbarValue As Object
+    Friend Shared sbarValue As Object
 
-    Friend sbarVolume As Object
+    Friend Shared sbarVolume As Object
 
-    Friend SearchTextbox As Object
+    Friend Shared SearchTextbox As Object
 
     Friend Const SEL_CHCK_BOX As String = "SEL_CHCK_BOX"
 
     Friend Const SEL_ITEM As String = "SEL_ITEM"
 
-    Friend Sub SelectSearchOnEmptyData(ByVal ParamArray args() As Object)
+    Friend Shared Sub SelectSearchOnEmptyData(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Sub SetIsScreenShown(ByVal ParamArray args() As Object)
+    Friend Shared Sub SetIsScreenShown(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Sub SetLctBlabelsWithValues(ByVal ParamArray args() As Object)
+    Friend Shared Sub SetLctBlabelsWithValues(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend ShowCreditRecord As Object
+    Friend Shared ShowCreditRecord As Object
 
-    Friend Function ShowCustomDialog(ByVal ParamArray args() As Object) As Object
+    Friend Shared Function ShowCustomDialog(ByVal ParamArray args() As Object) As Object
         Return Nothing
     End Function
 
-    Friend ShowDebitRecord As Object
+    Friend Shared ShowDebitRecord As Object
 
-    Friend Sub showEmptyRecords(ByVal ParamArray args() As Object)
+    Friend Shared Sub showEmptyRecords(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Sub SwitchToNextWindow(ByVal ParamArray args() As Object)
+    Friend Shared Sub SwitchToNextWindow(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Sub ToggleSearchPanel(ByVal ParamArray args() As Object)
+    Friend Shared Sub ToggleSearchPanel(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend TOTAL_GROSS_QUANTITY As Object
+    Friend Shared TOTAL_GROSS_QUANTITY As Object
 
-    Friend Sub UpdateWindowList(ByVal ParamArray args() As Object)
+    Friend Shared Sub UpdateWindowList(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend uscSearch As Object
+    Friend Shared uscSearch As Object
 
-    Friend Sub virtualListFillDataCache(ByVal ParamArray args() As Object)
+    Friend Shared Sub virtualListFillDataCache(ByVal ParamArray args() As Object)
     End Sub
 
     Friend Const ZERO As String = "ZERO"

@@ -3,20 +3,20 @@
 ''' </summary>
 Partial Public Class frmListBasket
 
-    Friend Sub ExitApplication(ByVal ParamArray args() As Object)
+    Friend Shared Sub ExitApplication(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend g_blnIsExitPending As Object
+    Friend Shared g_blnIsExitPending As Object
 
-    Friend g_clsExchangeListBasket As Object
+    Friend Shared g_clsExchangeListBasket As Object
 
-    Friend g_ClsScriptTable As Object
+    Friend Shared g_ClsScriptTable As Object
 
-    Friend g_clsUserSession As Object
+    Friend Shared g_clsUserSession As Object
 
-    Friend g_lstOpenForms As Object
+    Friend Shared g_lstOpenForms As Object
 
-    Friend Sub ResizeColumn(ByVal ParamArray args() As Object)
+    Friend Shared Sub ResizeColumn(ByVal ParamArray args() As Object)
     End Sub
 
 End Class

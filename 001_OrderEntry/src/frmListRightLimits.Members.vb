@@ -5,7 +5,7 @@ Partial Public Class frmListRightLimits
 
     Friend Const FONT_NAME As String = "FONT_NAME"
 
-    Friend GlobalCode As Object
+    Friend Shared GlobalCode As Object
 
     Friend Const MDI_TRADING_LIMIT_SETTING As String = "MDI_TRADING_LIMIT_SETTING"
 

@@ -3,10 +3,10 @@
 ''' </summary>
 Partial Public Class frmListRiskPreferences
 
-    Friend gblnUseProfiles As Object
+    Friend Shared gblnUseProfiles As Object
 
-    Friend gstrZENRORIO_DEFAULT_FONT As Object
+    Friend Shared gstrZENRORIO_DEFAULT_FONT As Object
 
-    Friend gstrZENRORIO_RISK_PREFERENCES As Object
+    Friend Shared gstrZENRORIO_RISK_PREFERENCES As Object
 
 End Class

@@ -3,8 +3,8 @@
 ''' </summary>
 Partial Public Class frmMasters
 
-    Friend Is_MultiFormOwner As Object
+    Friend Shared Is_MultiFormOwner As Object
 
-    Friend modGlobal As Object
+    Friend Shared modGlobal As Object
 
 End Class

@@ -3,11 +3,11 @@
 ''' </summary>
 Partial Public Class frmModifyTrade
 
-    Friend Function CreateServletUrl_SendMessage(ByVal ParamArray args() As Object) As Object
+    Friend Shared Function CreateServletUrl_SendMessage(ByVal ParamArray args() As Object) As Object
         Return Nothing
     End Function
 
-    Friend IC_GDB As Object
+    Friend Shared IC_GDB As Object
 
     Friend Const LABEL_INFO As String = "LABEL_INFO"
 
@@ -19,16 +19,16 @@ Partial Public Class frmModifyTrade
 
     Friend Const NUM_3 As String = "NUM_3"
 
-    Friend objLoginDetails As Object
+    Friend Shared objLoginDetails As Object
 
     Friend Const SERVLET_PARAM_GLOBAL_ID As String = "SERVLET_PARAM_GLOBAL_ID"
 
-    Friend SysDB As Object
+    Friend Shared SysDB As Object
 
     Friend Const TAG_RECORD_START As String = "TAG_RECORD_START"
 
-    Friend TradeDB As Object
+    Friend Shared TradeDB As Object
 
-    Friend WindowAccessManager As Object
+    Friend Shared WindowAccessManager As Object
 
 End Class

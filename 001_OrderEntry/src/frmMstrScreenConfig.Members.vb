@@ -3,14 +3,14 @@
 ''' </summary>
 Partial Public Class frmMstrScreenConfig
 
-    Friend MsgDupModules As Object
+    Friend Shared MsgDupModules As Object
 
-    Friend MsgPrmptSaveNewConfig As Object
+    Friend Shared MsgPrmptSaveNewConfig As Object
 
-    Friend MsgSelectField As Object
+    Friend Shared MsgSelectField As Object
 
-    Friend strDoubleSlash As Object
+    Friend Shared strDoubleSlash As Object
 
-    Friend UserInformation As Object
+    Friend Shared UserInformation As Object
 
 End Class

@@ -3,7 +3,7 @@
 ''' </summary>
 Partial Public Class frmProfile
 
-    Friend Sub InitializeControls(ByVal ParamArray args() As Object)
+    Friend Shared Sub InitializeControls(ByVal ParamArray args() As Object)
     End Sub
 
 End Class

@@ -5,7 +5,7 @@ Partial Public Class frmRiskPreferences
 
     Friend Const P_IS_BULLS As String = "P_IS_BULLS"
 
-    Friend Sub SetFormLocation(ByVal ParamArray args() As Object)
+    Friend Shared Sub SetFormLocation(ByVal ParamArray args() As Object)
     End Sub
 
 End Class

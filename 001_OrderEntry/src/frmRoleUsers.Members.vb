@@ -3,6 +3,6 @@
 ''' </summary>
 Partial Public Class frmRoleUsers
 
-    Friend CompositeWindow As Object
+    Friend Shared CompositeWindow As Object
 
 End Class

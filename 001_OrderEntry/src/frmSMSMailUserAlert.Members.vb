@@ -3,6 +3,6 @@
 ''' </summary>
 Partial Public Class frmSMSMailUserAlert
 
-    Friend LanguageTranslation As Object
+    Friend Shared LanguageTranslation As Object
 
 End Class

@@ -7,7 +7,7 @@ Partial Public Class frmSearchGroups
 
     Friend Const CANCEL_FLAG As String = "CANCEL_FLAG"
 
-    Friend cTexts As Object
+    Friend Shared cTexts As Object
 
     Friend Const DELIMITER_STR As String = "DELIMITER_STR"
 

@@ -3,6 +3,6 @@
 ''' </summary>
 Partial Public Class frmTradingRights
 
-    Friend FormController As Object
+    Friend Shared FormController As Object
 
 End Class

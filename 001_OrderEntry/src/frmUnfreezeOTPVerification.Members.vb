@@ -3,9 +3,9 @@
 ''' </summary>
 Partial Public Class frmUnfreezeOTPVerification
 
-    Friend FixedParts As Object
+    Friend Shared FixedParts As Object
 
-    Friend UtilFXs As Object
+    Friend Shared UtilFXs As Object
 
     Friend NotInheritable Class ResMsgConst
         Public Const RES_OTP_NOTENTERED As String = "RES_OTP_NOTENTERED"

@@ -3,331 +3,331 @@
 ''' </summary>
 Partial Public Class frmUser
 
-    Friend aaCheckBox As Object
+    Friend Shared aaCheckBox As Object
 
-    Friend BasicBackcolorB As Object
+    Friend Shared BasicBackcolorB As Object
 
-    Friend BasicBackcolorG As Object
+    Friend Shared BasicBackcolorG As Object
 
-    Friend BasicBackcolorR As Object
+    Friend Shared BasicBackcolorR As Object
 
-    Friend btnportfolioPreferenceAccept As Object
+    Friend Shared btnportfolioPreferenceAccept As Object
 
-    Friend chkbasispriceoutofrange As Object
+    Friend Shared chkbasispriceoutofrange As Object
 
-    Friend Sub ClearTextBoxes(ByVal ParamArray args() As Object)
+    Friend Shared Sub ClearTextBoxes(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Sub ClearUserProfileControls(ByVal ParamArray args() As Object)
+    Friend Shared Sub ClearUserProfileControls(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend cp_CheckPTSTIntraAutoSQ As Object
+    Friend Shared cp_CheckPTSTIntraAutoSQ As Object
 
-    Friend cp_CheckPTSTIntraBonds As Object
+    Friend Shared cp_CheckPTSTIntraBonds As Object
 
-    Friend cp_CheckPTSTIntraCDS As Object
+    Friend Shared cp_CheckPTSTIntraCDS As Object
 
-    Friend cp_CheckPTSTIntraComm As Object
+    Friend Shared cp_CheckPTSTIntraComm As Object
 
-    Friend cp_CheckPTSTIntraCT As Object
+    Friend Shared cp_CheckPTSTIntraCT As Object
 
-    Friend cp_CheckPTSTIntraCT_AUD As Object
+    Friend Shared cp_CheckPTSTIntraCT_AUD As Object
 
-    Friend cp_CheckPTSTIntraCT_CAD As Object
+    Friend Shared cp_CheckPTSTIntraCT_CAD As Object
 
-    Friend cp_CheckPTSTIntraCT_USD As Object
+    Friend Shared cp_CheckPTSTIntraCT_USD As Object
 
-    Friend cp_CheckPTSTIntraDer As Object
+    Friend Shared cp_CheckPTSTIntraDer As Object
 
-    Friend cp_CheckPTSTIntraEq As Object
+    Friend Shared cp_CheckPTSTIntraEq As Object
 
-    Friend cp_CheckPTSTIntraFO As Object
+    Friend Shared cp_CheckPTSTIntraFO As Object
 
-    Friend cp_CheckPTSTIntraIC As Object
+    Friend Shared cp_CheckPTSTIntraIC As Object
 
-    Friend cp_CheckPTSTIntraIPO As Object
+    Friend Shared cp_CheckPTSTIntraIPO As Object
 
-    Friend cp_CheckPTSTIntraMCX As Object
+    Friend Shared cp_CheckPTSTIntraMCX As Object
 
-    Friend cp_CheckPTSTIntraMF As Object
+    Friend Shared cp_CheckPTSTIntraMF As Object
 
-    Friend cp_CheckPTSTIntraMW As Object
+    Friend Shared cp_CheckPTSTIntraMW As Object
 
-    Friend cp_CheckPTSTIntraNCDEX As Object
+    Friend Shared cp_CheckPTSTIntraNCDEX As Object
 
-    Friend cp_CheckPTSTIntraReserved1 As Object
+    Friend Shared cp_CheckPTSTIntraReserved1 As Object
 
-    Friend cp_CheckPTSTIntraReserved2 As Object
+    Friend Shared cp_CheckPTSTIntraReserved2 As Object
 
-    Friend cp_CheckPTSTIntraUCX As Object
+    Friend Shared cp_CheckPTSTIntraUCX As Object
 
-    Friend cp_CheckPTSTQryAutoSQ As Object
+    Friend Shared cp_CheckPTSTQryAutoSQ As Object
 
-    Friend cp_CheckPTSTQryBonds As Object
+    Friend Shared cp_CheckPTSTQryBonds As Object
 
-    Friend cp_CheckPTSTQryCDS As Object
+    Friend Shared cp_CheckPTSTQryCDS As Object
 
-    Friend cp_CheckPTSTQryComm As Object
+    Friend Shared cp_CheckPTSTQryComm As Object
 
-    Friend cp_CheckPTSTQryCT As Object
+    Friend Shared cp_CheckPTSTQryCT As Object
 
-    Friend cp_CheckPTSTQryCT_AUD As Object
+    Friend Shared cp_CheckPTSTQryCT_AUD As Object
 
-    Friend cp_CheckPTSTQryCT_CAD As Object
+    Friend Shared cp_CheckPTSTQryCT_CAD As Object
 
-    Friend cp_CheckPTSTQryCTusd As Object
+    Friend Shared cp_CheckPTSTQryCTusd As Object
 
-    Friend cp_CheckPTSTQryDer As Object
+    Friend Shared cp_CheckPTSTQryDer As Object
 
-    Friend cp_CheckPTSTQryEq As Object
+    Friend Shared cp_CheckPTSTQryEq As Object
 
-    Friend cp_CheckPTSTQryFO As Object
+    Friend Shared cp_CheckPTSTQryFO As Object
 
-    Friend cp_CheckPTSTQryInvC As Object
+    Friend Shared cp_CheckPTSTQryInvC As Object
 
-    Friend cp_CheckPTSTQryIPO As Object
+    Friend Shared cp_CheckPTSTQryIPO As Object
 
-    Friend cp_CheckPTSTQryMCX As Object
+    Friend Shared cp_CheckPTSTQryMCX As Object
 
-    Friend cp_CheckPTSTQryMF As Object
+    Friend Shared cp_CheckPTSTQryMF As Object
 
-    Friend cp_CheckPTSTQryMW As Object
+    Friend Shared cp_CheckPTSTQryMW As Object
 
-    Friend cp_CheckPTSTQryNCDEX As Object
+    Friend Shared cp_CheckPTSTQryNCDEX As Object
 
-    Friend cp_CheckPTSTQryReserved1 As Object
+    Friend Shared cp_CheckPTSTQryReserved1 As Object
 
-    Friend cp_CheckPTSTQryReserved2 As Object
+    Friend Shared cp_CheckPTSTQryReserved2 As Object
 
-    Friend cp_CheckPTSTQryUCX As Object
+    Friend Shared cp_CheckPTSTQryUCX As Object
 
-    Friend cp_ChkBackOfficeChangeIdPan As Object
+    Friend Shared cp_ChkBackOfficeChangeIdPan As Object
 
-    Friend cp_chkMTFIntraAutoSqOff As Object
+    Friend Shared cp_chkMTFIntraAutoSqOff As Object
 
-    Friend cp_chkMTFIntraBonds As Object
+    Friend Shared cp_chkMTFIntraBonds As Object
 
-    Friend cp_chkMTFIntraCDS As Object
+    Friend Shared cp_chkMTFIntraCDS As Object
 
-    Friend cp_chkMTFIntraComm As Object
+    Friend Shared cp_chkMTFIntraComm As Object
 
-    Friend cp_chkMTFIntraCT As Object
+    Friend Shared cp_chkMTFIntraCT As Object
 
-    Friend cp_chkMTFIntraCT_AUD As Object
+    Friend Shared cp_chkMTFIntraCT_AUD As Object
 
-    Friend cp_chkMTFIntraCT_CAD As Object
+    Friend Shared cp_chkMTFIntraCT_CAD As Object
 
-    Friend cp_ChkMTFIntraCT_USD As Object
+    Friend Shared cp_ChkMTFIntraCT_USD As Object
 
-    Friend cp_chkMTFIntraDer As Object
+    Friend Shared cp_chkMTFIntraDer As Object
 
-    Friend cp_chkMTFIntraEQ As Object
+    Friend Shared cp_chkMTFIntraEQ As Object
 
-    Friend cp_chkMTFIntraFO As Object
+    Friend Shared cp_chkMTFIntraFO As Object
 
-    Friend cp_chkMTFIntraIC As Object
+    Friend Shared cp_chkMTFIntraIC As Object
 
-    Friend cp_chkMTFIntraIPO As Object
+    Friend Shared cp_chkMTFIntraIPO As Object
 
-    Friend cp_chkMTFIntraMCX As Object
+    Friend Shared cp_chkMTFIntraMCX As Object
 
-    Friend cp_chkMTFIntraMF As Object
+    Friend Shared cp_chkMTFIntraMF As Object
 
-    Friend cp_chkMTFIntraMW As Object
+    Friend Shared cp_chkMTFIntraMW As Object
 
-    Friend cp_chkMTFIntraNCDEX As Object
+    Friend Shared cp_chkMTFIntraNCDEX As Object
 
-    Friend cp_chkMTFIntraReserved1 As Object
+    Friend Shared cp_chkMTFIntraReserved1 As Object
 
-    Friend cp_chkMTFIntraReserved2 As Object
+    Friend Shared cp_chkMTFIntraReserved2 As Object
 
-    Friend cp_chkMTFIntraUCX As Object
+    Friend Shared cp_chkMTFIntraUCX As Object
 
-    Friend cp_chkMTFQryAutoSqOff As Object
+    Friend Shared cp_chkMTFQryAutoSqOff As Object
 
-    Friend cp_chkMTFQryBonds As Object
+    Friend Shared cp_chkMTFQryBonds As Object
 
-    Friend cp_chkMTFQryCDS As Object
+    Friend Shared cp_chkMTFQryCDS As Object
 
-    Friend cp_chkMTFQryComm As Object
+    Friend Shared cp_chkMTFQryComm As Object
 
-    Friend cp_chkMTFQryCT As Object
+    Friend Shared cp_chkMTFQryCT As Object
 
-    Friend cp_chkMTFQryCT_AUD As Object
+    Friend Shared cp_chkMTFQryCT_AUD As Object
 
-    Friend cp_chkMTFQryCT_CAD As Object
+    Friend Shared cp_chkMTFQryCT_CAD As Object
 
-    Friend cp_chkMTFQryCT_USD As Object
+    Friend Shared cp_chkMTFQryCT_USD As Object
 
-    Friend cp_chkMTFQryDer As Object
+    Friend Shared cp_chkMTFQryDer As Object
 
-    Friend cp_chkMTFQryEq As Object
+    Friend Shared cp_chkMTFQryEq As Object
 
-    Friend cp_chkMTFQryFO As Object
+    Friend Shared cp_chkMTFQryFO As Object
 
-    Friend cp_chkMTFQryIC As Object
+    Friend Shared cp_chkMTFQryIC As Object
 
-    Friend cp_chkMTFQryIPO As Object
+    Friend Shared cp_chkMTFQryIPO As Object
 
-    Friend cp_chkMTFQryMCX As Object
+    Friend Shared cp_chkMTFQryMCX As Object
 
-    Friend cp_chkMTFQryMF As Object
+    Friend Shared cp_chkMTFQryMF As Object
 
-    Friend cp_chkMTFQryMW As Object
+    Friend Shared cp_chkMTFQryMW As Object
 
-    Friend cp_chkMTFQryNCDEX As Object
+    Friend Shared cp_chkMTFQryNCDEX As Object
 
-    Friend cp_chkMTFQryReserved1 As Object
+    Friend Shared cp_chkMTFQryReserved1 As Object
 
-    Friend cp_chkMTFQryReserved2 As Object
+    Friend Shared cp_chkMTFQryReserved2 As Object
 
-    Friend cp_chkMTFQryUCX As Object
+    Friend Shared cp_chkMTFQryUCX As Object
 
-    Friend cp_txtDepoPrefUSDeliveryForcast As Object
+    Friend Shared cp_txtDepoPrefUSDeliveryForcast As Object
 
-    Friend cp_txtDepoPrefUSMarginForcast As Object
+    Friend Shared cp_txtDepoPrefUSMarginForcast As Object
 
-    Friend Sub DisableCtrls(ByVal ParamArray args() As Object)
+    Friend Shared Sub DisableCtrls(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Sub DisplaySearchControl(ByVal ParamArray args() As Object)
+    Friend Shared Sub DisplaySearchControl(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend editCheckBox As Object
+    Friend Shared editCheckBox As Object
 
-    Friend Sub EnableDisableControlsForUser(ByVal ParamArray args() As Object)
+    Friend Shared Sub EnableDisableControlsForUser(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Function EnableDisableControlsInTabControl(ByVal ParamArray args() As Object) As Object
+    Friend Shared Function EnableDisableControlsInTabControl(ByVal ParamArray args() As Object) As Object
         Return Nothing
     End Function
 
-    Friend Sub EnableDisableFields(ByVal ParamArray args() As Object)
+    Friend Shared Sub EnableDisableFields(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend exCheckBox As Object
+    Friend Shared exCheckBox As Object
 
-    Friend exPrtptyCheckBox As Object
+    Friend Shared exPrtptyCheckBox As Object
 
-    Friend FontNameClass As Object
+    Friend Shared FontNameClass As Object
 
-    Friend Sub G_AttachGuiEvents(ByVal ParamArray args() As Object)
+    Friend Shared Sub G_AttachGuiEvents(ByVal ParamArray args() As Object)
     End Sub
 
     Friend Const G_EMPTY_STRING As String = "G_EMPTY_STRING"
 
-    Friend G_IsLoginIDEnabled As Object
+    Friend Shared G_IsLoginIDEnabled As Object
 
-    Friend G_LoginIdPrefix As Object
+    Friend Shared G_LoginIdPrefix As Object
 
-    Friend g_objUser As Object
+    Friend Shared g_objUser As Object
 
-    Friend g_objUserConfiguration As Object
+    Friend Shared g_objUserConfiguration As Object
 
-    Friend Sub G_SetcpPanel(ByVal ParamArray args() As Object)
+    Friend Shared Sub G_SetcpPanel(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend G_TraderBOId As Object
+    Friend Shared G_TraderBOId As Object
 
-    Friend G_UserInfo As Object
+    Friend Shared G_UserInfo As Object
 
-    Friend Sub HideAdminOptions(ByVal ParamArray args() As Object)
+    Friend Shared Sub HideAdminOptions(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Sub InitializeComponent(ByVal ParamArray args() As Object)
+    Friend Shared Sub InitializeComponent(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Sub InitializeDefaults(ByVal ParamArray args() As Object)
+    Friend Shared Sub InitializeDefaults(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend IsMdiTheme As Object
+    Friend Shared IsMdiTheme As Object
 
-    Friend LanguageTranslation As Object
+    Friend Shared LanguageTranslation As Object
 
-    Friend LoggedInUser As Object
+    Friend Shared LoggedInUser As Object
 
-    Friend loginTab As Object
+    Friend Shared loginTab As Object
 
-    Friend markToMarket As Object
+    Friend Shared markToMarket As Object
 
-    Friend markToMarketTab As Object
+    Friend Shared markToMarketTab As Object
 
-    Friend MenuPanel As Object
+    Friend Shared MenuPanel As Object
 
-    Friend mpRadioButton As Object
+    Friend Shared mpRadioButton As Object
 
     Friend Const MTM_ADMIN_SUCCESS As String = "MTM_ADMIN_SUCCESS"
 
-    Friend NodeToControlMapping As Object
+    Friend Shared NodeToControlMapping As Object
 
-    Friend OrderPreferncesTab As Object
+    Friend Shared OrderPreferncesTab As Object
 
     Friend Const PATTERN_BACKOFFICEID As String = "PATTERN_BACKOFFICEID"
 
-    Friend Sub PerformAutoScroll(ByVal ParamArray args() As Object)
+    Friend Shared Sub PerformAutoScroll(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend poRadioButton As Object
+    Friend Shared poRadioButton As Object
 
-    Friend portfolioPreferenceTab As Object
+    Friend Shared portfolioPreferenceTab As Object
 
-    Friend ppRadioButton As Object
+    Friend Shared ppRadioButton As Object
 
-    Friend ptCheckBox As Object
+    Friend Shared ptCheckBox As Object
 
-    Friend rdoMkt5 As Object
+    Friend Shared rdoMkt5 As Object
 
-    Friend RequestHelper As Object
+    Friend Shared RequestHelper As Object
 
     Friend Const S_EMPTY As String = "S_EMPTY"
 
     Friend Const SEBI_ID As String = "SEBI_ID"
 
-    Friend Sub SetButtonPanel(ByVal ParamArray args() As Object)
+    Friend Shared Sub SetButtonPanel(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Sub SetDepositPrefPermissionsControls(ByVal ParamArray args() As Object)
+    Friend Shared Sub SetDepositPrefPermissionsControls(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Sub SetIntraTabImages(ByVal ParamArray args() As Object)
+    Friend Shared Sub SetIntraTabImages(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend setRightsLimits As Object
+    Friend Shared setRightsLimits As Object
 
-    Friend setRightsLimitsTab As Object
+    Friend Shared setRightsLimitsTab As Object
 
-    Friend studyComboBox As Object
+    Friend Shared studyComboBox As Object
 
-    Friend tbBackOfficeIdTxt As Object
+    Friend Shared tbBackOfficeIdTxt As Object
 
-    Friend tbUserIdTxt As Object
+    Friend Shared tbUserIdTxt As Object
 
-    Friend tlpnlDepositPref As Object
+    Friend Shared tlpnlDepositPref As Object
 
-    Friend tlpnlValueMargin As Object
+    Friend Shared tlpnlValueMargin As Object
 
-    Friend tlpnlValueMargin_Del As Object
+    Friend Shared tlpnlValueMargin_Del As Object
 
-    Friend tlpnlValueMargin_MTF As Object
+    Friend Shared tlpnlValueMargin_MTF As Object
 
-    Friend tlpnlValueMargin_PTST As Object
+    Friend Shared tlpnlValueMargin_PTST As Object
 
-    Friend tradingRightsTab As Object
+    Friend Shared tradingRightsTab As Object
 
-    Friend upCheckBox As Object
+    Friend Shared upCheckBox As Object
 
-    Friend Sub UpdateLanguage(ByVal ParamArray args() As Object)
+    Friend Shared Sub UpdateLanguage(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend userOrderPreferencesControl As Object
+    Friend Shared userOrderPreferencesControl As Object
 
-    Friend userProfileAndRights As Object
+    Friend Shared userProfileAndRights As Object
 
-    Friend userProfileAndRightsTab As Object
+    Friend Shared userProfileAndRightsTab As Object
 
-    Friend UserProfileTab As Object
+    Friend Shared UserProfileTab As Object
 
-    Friend UserTemplate As Object
+    Friend Shared UserTemplate As Object
 
     Friend NotInheritable Class FlexAccountConstants
         Public Const BUTTON_PREFIX As String = "BUTTON_PREFIX"

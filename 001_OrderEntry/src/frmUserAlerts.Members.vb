@@ -3,181 +3,181 @@
 ''' </summary>
 Partial Public Class frmUserAlerts
 
-    Friend _dtExpiry As Object
+    Friend Shared _dtExpiry As Object
 
-    Friend _objContractSelector As Object
+    Friend Shared _objContractSelector As Object
 
-    Friend Alerts As Object
+    Friend Shared Alerts As Object
 
-    Friend Sub CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Friend Shared Sub CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
     End Sub
 
-    Friend Sub ClearPanel(ByVal ParamArray args() As Object)
+    Friend Shared Sub ClearPanel(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Sub cmbexchange_SelectedIndexChanged(ByVal ParamArray args() As Object)
+    Friend Shared Sub cmbexchange_SelectedIndexChanged(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Function CommoAlertComboBox(ByVal ParamArray args() As Object) As Object
+    Friend Shared Function CommoAlertComboBox(ByVal ParamArray args() As Object) As Object
         Return Nothing
     End Function
 
-    Friend CommonOperations As Object
+    Friend Shared CommonOperations As Object
 
-    Friend Function ConditionsQueryInitialisation(ByVal ParamArray args() As Object) As Object
+    Friend Shared Function ConditionsQueryInitialisation(ByVal ParamArray args() As Object) As Object
         Return Nothing
     End Function
 
-    Friend connectLiteLocal As Object
+    Friend Shared connectLiteLocal As Object
 
-    Friend Function ContractNameComboBox(ByVal ParamArray args() As Object) As Object
+    Friend Shared Function ContractNameComboBox(ByVal ParamArray args() As Object) As Object
         Return Nothing
     End Function
 
-    Friend ctrlPricetxtBoxArbitrageIn As Object
+    Friend Shared ctrlPricetxtBoxArbitrageIn As Object
 
-    Friend ctrlPricetxtBoxArbitrageOut As Object
+    Friend Shared ctrlPricetxtBoxArbitrageOut As Object
 
-    Friend ctrlPricetxtBoxIndexIn As Object
+    Friend Shared ctrlPricetxtBoxIndexIn As Object
 
-    Friend ctrlPriceTxtBoxIndexOut As Object
+    Friend Shared ctrlPriceTxtBoxIndexOut As Object
 
-    Friend ctrlPricetxtBoxLowerCkt As Object
+    Friend Shared ctrlPricetxtBoxLowerCkt As Object
 
-    Friend ctrlPricetxtBoxLtpChangeIn As Object
+    Friend Shared ctrlPricetxtBoxLtpChangeIn As Object
 
-    Friend ctrlPricetxtBoxLtpChangeOut As Object
+    Friend Shared ctrlPricetxtBoxLtpChangeOut As Object
 
-    Friend ctrlPriceTxtBoxLTPIn As Object
+    Friend Shared ctrlPriceTxtBoxLTPIn As Object
 
-    Friend ctrlPriceTxtBoxLtpOut As Object
+    Friend Shared ctrlPriceTxtBoxLtpOut As Object
 
-    Friend ctrlPricetxtBoxUpperCkt As Object
+    Friend Shared ctrlPricetxtBoxUpperCkt As Object
 
-    Friend dbCon As Object
+    Friend Shared dbCon As Object
 
-    Friend DbConstants As Object
+    Friend Shared DbConstants As Object
 
-    Friend Function DetailsQueryInitialisation(ByVal ParamArray args() As Object) As Object
+    Friend Shared Function DetailsQueryInitialisation(ByVal ParamArray args() As Object) As Object
         Return Nothing
     End Function
 
-    Friend Sub EffectiveExpiryDateTime(ByVal ParamArray args() As Object)
+    Friend Shared Sub EffectiveExpiryDateTime(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend ExchangeHelper As Object
+    Friend Shared ExchangeHelper As Object
 
-    Friend FCCaptionText As Object
+    Friend Shared FCCaptionText As Object
 
-    Friend FECEmptyText As Object
+    Friend Shared FECEmptyText As Object
 
-    Friend FEDefaultEx As Object
+    Friend Shared FEDefaultEx As Object
 
-    Friend General_OLD As Object
+    Friend Shared General_OLD As Object
 
-    Friend Function GetAllContractNames(ByVal ParamArray args() As Object) As Object
+    Friend Shared Function GetAllContractNames(ByVal ParamArray args() As Object) As Object
         Return Nothing
     End Function
 
-    Friend Sub GetAllSearchControl(ByVal ParamArray args() As Object)
+    Friend Shared Sub GetAllSearchControl(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Function GetAllSegments(ByVal ParamArray args() As Object) As Object
+    Friend Shared Function GetAllSegments(ByVal ParamArray args() As Object) As Object
         Return Nothing
     End Function
 
-    Friend Function GetConditionTypeCode(ByVal ParamArray args() As Object) As Object
+    Friend Shared Function GetConditionTypeCode(ByVal ParamArray args() As Object) As Object
         Return Nothing
     End Function
 
-    Friend Function GetInsertQueryForDetail(ByVal ParamArray args() As Object) As Object
+    Friend Shared Function GetInsertQueryForDetail(ByVal ParamArray args() As Object) As Object
         Return Nothing
     End Function
 
-    Friend Function GetMaxId(ByVal ParamArray args() As Object) As Object
+    Friend Shared Function GetMaxId(ByVal ParamArray args() As Object) As Object
         Return Nothing
     End Function
 
-    Friend Function GetTypeCodeFromText(ByVal ParamArray args() As Object) As Object
+    Friend Shared Function GetTypeCodeFromText(ByVal ParamArray args() As Object) As Object
         Return Nothing
     End Function
 
-    Friend Function GetUpdateQueryForDetail(ByVal ParamArray args() As Object) As Object
+    Friend Shared Function GetUpdateQueryForDetail(ByVal ParamArray args() As Object) As Object
         Return Nothing
     End Function
 
-    Friend GetUserAlertDetail As Object
+    Friend Shared GetUserAlertDetail As Object
 
-    Friend Function GetValueTypeForPriceType(ByVal ParamArray args() As Object) As Object
+    Friend Shared Function GetValueTypeForPriceType(ByVal ParamArray args() As Object) As Object
         Return Nothing
     End Function
 
-    Friend GridWidth As Object
+    Friend Shared GridWidth As Object
 
-    Friend Sub InitializeForm(ByVal ParamArray args() As Object)
+    Friend Shared Sub InitializeForm(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Sub InitializePanel(ByVal ParamArray args() As Object)
+    Friend Shared Sub InitializePanel(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Function LimitOLTrigger(ByVal ParamArray args() As Object) As Object
+    Friend Shared Function LimitOLTrigger(ByVal ParamArray args() As Object) As Object
         Return Nothing
     End Function
 
-    Friend Sub LoadIndexContract(ByVal ParamArray args() As Object)
+    Friend Shared Sub LoadIndexContract(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Sub LoadUserAlertDetails(ByVal ParamArray args() As Object)
+    Friend Shared Sub LoadUserAlertDetails(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend mContract As Object
+    Friend Shared mContract As Object
 
-    Friend Function muxQuantityTextBox(ByVal ParamArray args() As Object) As Object
+    Friend Shared Function muxQuantityTextBox(ByVal ParamArray args() As Object) As Object
         Return Nothing
     End Function
 
-    Friend Function OLAlertPanel(ByVal ParamArray args() As Object) As Object
+    Friend Shared Function OLAlertPanel(ByVal ParamArray args() As Object) As Object
         Return Nothing
     End Function
 
-    Friend oTables As Object
+    Friend Shared oTables As Object
 
-    Friend oUtility_EMS As Object
+    Friend Shared oUtility_EMS As Object
 
-    Friend Sub ResetContractSelector(ByVal ParamArray args() As Object)
+    Friend Shared Sub ResetContractSelector(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Sub SetBorder(ByVal ParamArray args() As Object)
+    Friend Shared Sub SetBorder(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Sub SetFont(ByVal ParamArray args() As Object)
+    Friend Shared Sub SetFont(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Sub SetFormContainer(ByVal ParamArray args() As Object)
+    Friend Shared Sub SetFormContainer(ByVal ParamArray args() As Object)
     End Sub
 
     Friend Const SINGLE_QUOTE As String = "SINGLE_QUOTE"
 
-    Friend Function TickAlertPanel(ByVal ParamArray args() As Object) As Object
+    Friend Shared Function TickAlertPanel(ByVal ParamArray args() As Object) As Object
         Return Nothing
     End Function
 
-    Friend Function TikTrigger(ByVal ParamArray args() As Object) As Object
+    Friend Shared Function TikTrigger(ByVal ParamArray args() As Object) As Object
         Return Nothing
     End Function
 
-    Friend Function TimeIntervalComboBox(ByVal ParamArray args() As Object) As Object
+    Friend Shared Function TimeIntervalComboBox(ByVal ParamArray args() As Object) As Object
         Return Nothing
     End Function
 
-    Friend TradeUtility As Object
+    Friend Shared TradeUtility As Object
 
-    Friend Sub UpdateAlertMaster(ByVal ParamArray args() As Object)
+    Friend Shared Sub UpdateAlertMaster(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Sub UpdateScriptSymbols(ByVal ParamArray args() As Object)
+    Friend Shared Sub UpdateScriptSymbols(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend UserInfo As Object
+    Friend Shared UserInfo As Object
 
 End Class

@@ -3,8 +3,8 @@
 ''' </summary>
 Partial Public Class frmUserConfigurationDetails
 
-    Friend objBusinessLogic As Object
+    Friend Shared objBusinessLogic As Object
 
-    Friend objStocksFromServer As Object
+    Friend Shared objStocksFromServer As Object
 
 End Class

@@ -3,42 +3,42 @@
 ''' </summary>
 Partial Public Class frmUserDeposit
 
-    Friend CBOxcategory1 As Object
+    Friend Shared CBOxcategory1 As Object
 
-    Friend CBOxExchangeSegent1 As Object
+    Friend Shared CBOxExchangeSegent1 As Object
 
-    Friend CommonPickUpList As Object
+    Friend Shared CommonPickUpList As Object
 
-    Friend ctlBackOffice As Object
+    Friend Shared ctlBackOffice As Object
 
-    Friend Sub DisplayStatusCheckBox(ByVal ParamArray args() As Object)
+    Friend Shared Sub DisplayStatusCheckBox(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend EnumPopulate As Object
+    Friend Shared EnumPopulate As Object
 
     Friend Const GC_MINUS As String = "GC_MINUS"
 
     Friend Const GI_MSG_X_MUST_BE_LESS_THAN As String = "GI_MSG_X_MUST_BE_LESS_THAN"
 
-    Friend Sub InitializeDepositControls(ByVal ParamArray args() As Object)
+    Friend Shared Sub InitializeDepositControls(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Language As Object
+    Friend Shared Language As Object
 
-    Friend Sub onResponseReturned(ByVal sender As Object, ByVal e As EventArgs)
+    Friend Shared Sub onResponseReturned(ByVal sender As Object, ByVal e As EventArgs)
     End Sub
 
-    Friend Sub PopulateDisplay(ByVal ParamArray args() As Object)
+    Friend Shared Sub PopulateDisplay(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Sub SetFontAndBackground(ByVal ParamArray args() As Object)
+    Friend Shared Sub SetFontAndBackground(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend TxtBackOfficeClientId As Object
+    Friend Shared TxtBackOfficeClientId As Object
 
-    Friend UiText As Object
+    Friend Shared UiText As Object
 
-    Friend Sub UpdateButtonState(ByVal ParamArray args() As Object)
+    Friend Shared Sub UpdateButtonState(ByVal ParamArray args() As Object)
     End Sub
 
     Friend Const ZERO_STATIC_VALUE As String = "ZERO_STATIC_VALUE"

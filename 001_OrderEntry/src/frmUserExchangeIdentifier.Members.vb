@@ -3,15 +3,15 @@
 ''' </summary>
 Partial Public Class frmUserExchangeIdentifier
 
-    Friend DefaultExchange As Object
+    Friend Shared DefaultExchange As Object
 
     Friend Const IS_FOW As String = "IS_FOW"
 
-    Friend isMDI As Object
+    Friend Shared isMDI As Object
 
-    Friend Sub ResizeForm(ByVal ParamArray args() As Object)
+    Friend Shared Sub ResizeForm(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend UtilityEMS As Object
+    Friend Shared UtilityEMS As Object
 
 End Class

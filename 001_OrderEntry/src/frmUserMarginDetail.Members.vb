@@ -3,32 +3,32 @@
 ''' </summary>
 Partial Public Class frmUserMarginDetail
 
-    Friend blnAutoFitColWidth As Object
+    Friend Shared blnAutoFitColWidth As Object
 
-    Friend blnAutoFitHdrWidth As Object
+    Friend Shared blnAutoFitHdrWidth As Object
 
-    Friend blnFitColWidth As Object
+    Friend Shared blnFitColWidth As Object
 
     Friend Const COLVIEWDETAILS As String = "COLVIEWDETAILS"
 
-    Friend delimiterColumns As Object
+    Friend Shared delimiterColumns As Object
 
-    Friend delimiterRecords As Object
+    Friend Shared delimiterRecords As Object
 
-    Friend HttpBean As Object
+    Friend Shared HttpBean As Object
 
-    Friend intHeaderForeColorBlue As Object
+    Friend Shared intHeaderForeColorBlue As Object
 
-    Friend intHeaderForeColorGreen As Object
+    Friend Shared intHeaderForeColorGreen As Object
 
-    Friend intHeaderForeColorRed As Object
+    Friend Shared intHeaderForeColorRed As Object
 
     Friend Const PATH_IMAGE_BACKGROUND As String = "PATH_IMAGE_BACKGROUND"
 
-    Friend Sub RowHighLight(ByVal ParamArray args() As Object)
+    Friend Shared Sub RowHighLight(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Sub SetFormScreenWithFormCollection(ByVal ParamArray args() As Object)
+    Friend Shared Sub SetFormScreenWithFormCollection(ByVal ParamArray args() As Object)
     End Sub
 
 End Class

@@ -3,7 +3,7 @@
 ''' </summary>
 Partial Public Class frmUserPrefExch
 
-    Friend BaseWebApplication As Object
+    Friend Shared BaseWebApplication As Object
 
     Friend Const EX_NSE As String = "EX_NSE"
 

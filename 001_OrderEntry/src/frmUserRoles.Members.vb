@@ -3,7 +3,7 @@
 ''' </summary>
 Partial Public Class frmUserRoles
 
-    Friend gblnUseMDIContainer As Object
+    Friend Shared gblnUseMDIContainer As Object
 
     Friend Const NULLVAL As String = "NULLVAL"
 

@@ -3,625 +3,625 @@
 ''' </summary>
 Partial Public Class frmUserSettings
 
-    Friend _blnDarkTheme As Object
+    Friend Shared _blnDarkTheme As Object
 
-    Friend _blnNewtheme As Object
+    Friend Shared _blnNewtheme As Object
 
-    Friend AllowOrderInIndicesChart As Object
+    Friend Shared AllowOrderInIndicesChart As Object
 
-    Friend AllowZoom As Object
+    Friend Shared AllowZoom As Object
 
-    Friend AlternateMarketCaptionBackColor As Object
+    Friend Shared AlternateMarketCaptionBackColor As Object
 
-    Friend AlternateWatchlistBackColor As Object
+    Friend Shared AlternateWatchlistBackColor As Object
 
-    Friend AppCommon As Object
+    Friend Shared AppCommon As Object
 
-    Friend AppCore As Object
+    Friend Shared AppCore As Object
 
-    Friend AppMsg_Settings As Object
+    Friend Shared AppMsg_Settings As Object
 
-    Friend autoHideNotification As Object
+    Friend Shared autoHideNotification As Object
 
-    Friend AutoHideWatch As Object
+    Friend Shared AutoHideWatch As Object
 
-    Friend AutoSelectFirstSymbol As Object
+    Friend Shared AutoSelectFirstSymbol As Object
 
-    Friend AutoSuggestionToQuote As Object
+    Friend Shared AutoSuggestionToQuote As Object
 
-    Friend BackupRestoreClientsOrder_Watchlist As Object
+    Friend Shared BackupRestoreClientsOrder_Watchlist As Object
 
-    Friend Sub BindFormList(ByVal ParamArray args() As Object)
+    Friend Shared Sub BindFormList(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend bln_SearchFeedInMw As Object
+    Friend Shared bln_SearchFeedInMw As Object
 
-    Friend BOLT As Object
+    Friend Shared BOLT As Object
 
-    Friend CallExNo As Object
+    Friend Shared CallExNo As Object
 
-    Friend CAposBackColor As Object
+    Friend Shared CAposBackColor As Object
 
-    Friend CascadeWatchlist As Object
+    Friend Shared CascadeWatchlist As Object
 
-    Friend cbActivateScripAlert As Object
+    Friend Shared cbActivateScripAlert As Object
 
-    Friend cbScripAlertAudible As Object
+    Friend Shared cbScripAlertAudible As Object
 
-    Friend chcDefaultOrderType As Object
+    Friend Shared chcDefaultOrderType As Object
 
-    Friend Sub chcExchange(ByVal ParamArray args() As Object)
+    Friend Shared Sub chcExchange(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Sub chcInstruments(ByVal ParamArray args() As Object)
+    Friend Shared Sub chcInstruments(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend CheckSufficientFund As Object
+    Friend Shared CheckSufficientFund As Object
 
-    Friend chkallowzoom As Object
+    Friend Shared chkallowzoom As Object
 
-    Friend chkboxEnableScripSuggestion As Object
+    Friend Shared chkboxEnableScripSuggestion As Object
 
-    Friend chkbrcGeneralColor As Object
+    Friend Shared chkbrcGeneralColor As Object
 
-    Friend chkdisplaynotification As Object
+    Friend Shared chkdisplaynotification As Object
 
-    Friend chkenablettsetting As Object
+    Friend Shared chkenablettsetting As Object
 
-    Friend chkshowallsymbols As Object
+    Friend Shared chkshowallsymbols As Object
 
-    Friend chksortacending As Object
+    Friend Shared chksortacending As Object
 
-    Friend CircuitBackColor As Object
+    Friend Shared CircuitBackColor As Object
 
-    Friend ClientFont As Object
+    Friend Shared ClientFont As Object
 
-    Friend cmbfont As Object
+    Friend Shared cmbfont As Object
 
-    Friend cmbstartupexchangeCombo As Object
+    Friend Shared cmbstartupexchangeCombo As Object
 
-    Friend cmpDefaultState As Object
+    Friend Shared cmpDefaultState As Object
 
-    Friend cmpInstrumentType As Object
+    Friend Shared cmpInstrumentType As Object
 
-    Friend cmpLoginId As Object
+    Friend Shared cmpLoginId As Object
 
-    Friend cmpMnuSequence As Object
+    Friend Shared cmpMnuSequence As Object
 
-    Friend colDia As Object
+    Friend Shared colDia As Object
 
-    Friend CollapseMWChartOrder As Object
+    Friend Shared CollapseMWChartOrder As Object
 
-    Friend CommonGUI As Object
+    Friend Shared CommonGUI As Object
 
-    Friend CurrentUser As Object
+    Friend Shared CurrentUser As Object
 
-    Friend DefaultExchange As Object
+    Friend Shared DefaultExchange As Object
 
-    Friend DefaultExFromLst As Object
+    Friend Shared DefaultExFromLst As Object
 
-    Friend DefaultEXTo As Object
+    Friend Shared DefaultEXTo As Object
 
-    Friend DefaultOrderSettingsKey As Object
+    Friend Shared DefaultOrderSettingsKey As Object
 
-    Friend DisableAutoExCheckForGTTOrder As Object
+    Friend Shared DisableAutoExCheckForGTTOrder As Object
 
-    Friend DisableAutoExCheckForIntdayOrder As Object
+    Friend Shared DisableAutoExCheckForIntdayOrder As Object
 
-    Friend DisableExchangeIndices As Object
+    Friend Shared DisableExchangeIndices As Object
 
-    Friend DisableGTTDateDuration As Object
+    Friend Shared DisableGTTDateDuration As Object
 
-    Friend DisableMarketStatus As Object
+    Friend Shared DisableMarketStatus As Object
 
-    Friend DisableRiskMgmtColor As Object
+    Friend Shared DisableRiskMgmtColor As Object
 
-    Friend DisableTradeTicker As Object
+    Friend Shared DisableTradeTicker As Object
 
-    Friend DisableVirtualTradeButton As Object
+    Friend Shared DisableVirtualTradeButton As Object
 
-    Friend DisplayNotification As Object
+    Friend Shared DisplayNotification As Object
 
-    Friend DisplayWatchlistDate As Object
+    Friend Shared DisplayWatchlistDate As Object
 
-    Friend DividendRate As Object
+    Friend Shared DividendRate As Object
 
-    Friend DoNotCheckSufficientMargin As Object
+    Friend Shared DoNotCheckSufficientMargin As Object
 
-    Friend enableBook As Object
+    Friend Shared enableBook As Object
 
-    Friend EnableDarkTheme As Object
+    Friend Shared EnableDarkTheme As Object
 
-    Friend EnableMutiLegOrder As Object
+    Friend Shared EnableMutiLegOrder As Object
 
-    Friend enablePortfolio As Object
+    Friend Shared enablePortfolio As Object
 
-    Friend EnableScripBarSuggestion As Object
+    Friend Shared EnableScripBarSuggestion As Object
 
-    Friend EnableScrollingInMessageBox As Object
+    Friend Shared EnableScrollingInMessageBox As Object
 
-    Friend ExchangeWithFO As Object
+    Friend Shared ExchangeWithFO As Object
 
-    Friend Sub FillCommonOrdSettingsUC(ByVal ParamArray args() As Object)
+    Friend Shared Sub FillCommonOrdSettingsUC(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Sub FillDefaultHideTradeQty(ByVal ParamArray args() As Object)
+    Friend Shared Sub FillDefaultHideTradeQty(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Sub FillDefaultOrdType(ByVal ParamArray args() As Object)
+    Friend Shared Sub FillDefaultOrdType(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Sub FillDefaultPrice(ByVal ParamArray args() As Object)
+    Friend Shared Sub FillDefaultPrice(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Sub FillDefaultQty(ByVal ParamArray args() As Object)
+    Friend Shared Sub FillDefaultQty(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Sub FillDefaultStateCombo(ByVal ParamArray args() As Object)
+    Friend Shared Sub FillDefaultStateCombo(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Sub FillKeyMapCombo(ByVal ParamArray args() As Object)
+    Friend Shared Sub FillKeyMapCombo(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Sub FillMultiLegAltKeyCombo(ByVal ParamArray args() As Object)
+    Friend Shared Sub FillMultiLegAltKeyCombo(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Sub FillMultiLegHotKeyCombo(ByVal ParamArray args() As Object)
+    Friend Shared Sub FillMultiLegHotKeyCombo(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Sub fillOrdSettingComboforCOP(ByVal ParamArray args() As Object)
+    Friend Shared Sub fillOrdSettingComboforCOP(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Function FillOrdSettingsForExchange(ByVal ParamArray args() As Object) As Object
+    Friend Shared Function FillOrdSettingsForExchange(ByVal ParamArray args() As Object) As Object
         Return Nothing
     End Function
 
-    Friend Sub FillSelectedOrderSettings(ByVal ParamArray args() As Object)
+    Friend Shared Sub FillSelectedOrderSettings(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Sub FillStartupExchangeCombo(ByVal ParamArray args() As Object)
+    Friend Shared Sub FillStartupExchangeCombo(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Sub FillVsColorCombobox(ByVal ParamArray args() As Object)
+    Friend Shared Sub FillVsColorCombobox(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend FontColor As Object
+    Friend Shared FontColor As Object
 
-    Friend frmHomeContainer As Object
+    Friend Shared frmHomeContainer As Object
 
-    Friend frmMarketWatch As Object
+    Friend Shared frmMarketWatch As Object
 
-    Friend gblnAddMarketWatchDirectly As Object
+    Friend Shared gblnAddMarketWatchDirectly As Object
 
-    Friend gblnAllOrderScreens As Object
+    Friend Shared gblnAllOrderScreens As Object
 
-    Friend gblnAlwaysDefaultOrderType As Object
+    Friend Shared gblnAlwaysDefaultOrderType As Object
 
-    Friend gblnArrangeGrid As Object
+    Friend Shared gblnArrangeGrid As Object
 
-    Friend gblnAutoLoginIfCredentialsStored As Object
+    Friend Shared gblnAutoLoginIfCredentialsStored As Object
 
-    Friend gblnAutoSquareOffCase As Object
+    Friend Shared gblnAutoSquareOffCase As Object
 
-    Friend gblnCCDefaultsPriceQty As Object
+    Friend Shared gblnCCDefaultsPriceQty As Object
 
-    Friend gblnCmbUsersSearchDelay As Object
+    Friend Shared gblnCmbUsersSearchDelay As Object
 
-    Friend gblnDefaultHideQty As Object
+    Friend Shared gblnDefaultHideQty As Object
 
-    Friend gblnDefaultOrdType As Object
+    Friend Shared gblnDefaultOrdType As Object
 
-    Friend gblnDefaultPrice As Object
+    Friend Shared gblnDefaultPrice As Object
 
-    Friend gblnDefaultSetting As Object
+    Friend Shared gblnDefaultSetting As Object
 
-    Friend gblnDefaultState As Object
+    Friend Shared gblnDefaultState As Object
 
-    Friend gblnDefaultTradeQty As Object
+    Friend Shared gblnDefaultTradeQty As Object
 
-    Friend gblnDirBuy As Object
+    Friend Shared gblnDirBuy As Object
 
-    Friend gblnDirCnfOrd As Object
+    Friend Shared gblnDirCnfOrd As Object
 
-    Friend gblnDirOrdEntry As Object
+    Friend Shared gblnDirOrdEntry As Object
 
-    Friend gblnDirOrdOption As Object
+    Friend Shared gblnDirOrdOption As Object
 
-    Friend gblnDirQtyLock As Object
+    Friend Shared gblnDirQtyLock As Object
 
-    Friend gblndisableorefetching As Object
+    Friend Shared gblndisableorefetching As Object
 
-    Friend gblnDisplayConfirmationMsg As Object
+    Friend Shared gblnDisplayConfirmationMsg As Object
 
-    Friend gblnDisplayOrdMsgAfterPlace As Object
+    Friend Shared gblnDisplayOrdMsgAfterPlace As Object
 
-    Friend gblnEnableMultiLegMWShortcurt As Object
+    Friend Shared gblnEnableMultiLegMWShortcurt As Object
 
-    Friend gblnGeneralOption1 As Object
+    Friend Shared gblnGeneralOption1 As Object
 
-    Friend gblnGeneralOption10 As Object
+    Friend Shared gblnGeneralOption10 As Object
 
-    Friend gblnGeneralOption11 As Object
+    Friend Shared gblnGeneralOption11 As Object
 
-    Friend gblnGeneralOption12 As Object
+    Friend Shared gblnGeneralOption12 As Object
 
-    Friend gblnGeneralOption13 As Object
+    Friend Shared gblnGeneralOption13 As Object
 
-    Friend gblnGeneralOption14 As Object
+    Friend Shared gblnGeneralOption14 As Object
 
-    Friend gblnGeneralOption15 As Object
+    Friend Shared gblnGeneralOption15 As Object
 
-    Friend gblnGeneralOption16 As Object
+    Friend Shared gblnGeneralOption16 As Object
 
-    Friend gblnGeneralOption17 As Object
+    Friend Shared gblnGeneralOption17 As Object
 
-    Friend gblnGeneralOption18 As Object
+    Friend Shared gblnGeneralOption18 As Object
 
-    Friend gblnGeneralOption19 As Object
+    Friend Shared gblnGeneralOption19 As Object
 
-    Friend gblnGeneralOption2 As Object
+    Friend Shared gblnGeneralOption2 As Object
 
-    Friend gblnGeneralOption20 As Object
+    Friend Shared gblnGeneralOption20 As Object
 
-    Friend gblnGeneralOption3 As Object
+    Friend Shared gblnGeneralOption3 As Object
 
-    Friend gblnGeneralOption4 As Object
+    Friend Shared gblnGeneralOption4 As Object
 
-    Friend gblnGeneralOption5 As Object
+    Friend Shared gblnGeneralOption5 As Object
 
-    Friend gblnGeneralOption6 As Object
+    Friend Shared gblnGeneralOption6 As Object
 
-    Friend gblnGeneralOption7 As Object
+    Friend Shared gblnGeneralOption7 As Object
 
-    Friend gblnGeneralOption8 As Object
+    Friend Shared gblnGeneralOption8 As Object
 
-    Friend gblnGeneralOption9 As Object
+    Friend Shared gblnGeneralOption9 As Object
 
-    Friend gblnGroupNamePortfolio As Object
+    Friend Shared gblnGroupNamePortfolio As Object
 
-    Friend gblnloadSchIntoMarketWatch As Object
+    Friend Shared gblnloadSchIntoMarketWatch As Object
 
-    Friend gblnMessageCount As Object
+    Friend Shared gblnMessageCount As Object
 
-    Friend gblnMoveOneClickToTrdTicket As Object
+    Friend Shared gblnMoveOneClickToTrdTicket As Object
 
-    Friend gblnNewTab As Object
+    Friend Shared gblnNewTab As Object
 
-    Friend gblnNewWindowFocus As Object
+    Friend Shared gblnNewWindowFocus As Object
 
-    Friend gblnSaveLoginIDToCombo As Object
+    Friend Shared gblnSaveLoginIDToCombo As Object
 
-    Friend gblnSavePasswordToControls As Object
+    Friend Shared gblnSavePasswordToControls As Object
 
-    Friend gblnScripSearchDuration As Object
+    Friend Shared gblnScripSearchDuration As Object
 
-    Friend gblnSearchbarInTMC As Object
+    Friend Shared gblnSearchbarInTMC As Object
 
-    Friend gblnSearchFeed As Object
+    Friend Shared gblnSearchFeed As Object
 
-    Friend gblnSearchFeedEX As Object
+    Friend Shared gblnSearchFeedEX As Object
 
-    Friend gblnSearchIntoMarketWatch As Object
+    Friend Shared gblnSearchIntoMarketWatch As Object
 
-    Friend gblnSearchIntoMarketWatchMW As Object
+    Friend Shared gblnSearchIntoMarketWatchMW As Object
 
-    Friend gblnShowAllFieldOFS As Object
+    Friend Shared gblnShowAllFieldOFS As Object
 
-    Friend gblnShowConfirmation As Object
+    Friend Shared gblnShowConfirmation As Object
 
-    Friend gblnShowMsgForExchangeSegment As Object
+    Friend Shared gblnShowMsgForExchangeSegment As Object
 
-    Friend gblnShowNetGrossPnL As Object
+    Friend Shared gblnShowNetGrossPnL As Object
 
-    Friend gblnShowPopUpWindow As Object
+    Friend Shared gblnShowPopUpWindow As Object
 
-    Friend gblnShowQuote As Object
+    Friend Shared gblnShowQuote As Object
 
-    Friend gblnStartupExchange As Object
+    Friend Shared gblnStartupExchange As Object
 
-    Friend gblnTickerSubscribedInMarketWatch As Object
+    Friend Shared gblnTickerSubscribedInMarketWatch As Object
 
-    Friend gblnUserFullName As Object
+    Friend Shared gblnUserFullName As Object
 
-    Friend gblnUserLogin As Object
+    Friend Shared gblnUserLogin As Object
 
-    Friend gdecMinLotForEQ As Object
+    Friend Shared gdecMinLotForEQ As Object
 
-    Friend Sub GenerateUserSettingsFile(ByVal ParamArray args() As Object)
+    Friend Shared Sub GenerateUserSettingsFile(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend GetCurrentExchange As Object
+    Friend Shared GetCurrentExchange As Object
 
-    Friend gintChildRowColor As Object
+    Friend Shared gintChildRowColor As Object
 
-    Friend gintColorMapping As Object
+    Friend Shared gintColorMapping As Object
 
-    Friend gintGridBackColor As Object
+    Friend Shared gintGridBackColor As Object
 
-    Friend gintGridForeColor As Object
+    Friend Shared gintGridForeColor As Object
 
-    Friend gintGroupRowColor As Object
+    Friend Shared gintGroupRowColor As Object
 
-    Friend gintKeyMappingsIntegerType As Object
+    Friend Shared gintKeyMappingsIntegerType As Object
 
-    Friend gintNegativeColor As Object
+    Friend Shared gintNegativeColor As Object
 
-    Friend gintPositiveColor As Object
+    Friend Shared gintPositiveColor As Object
 
-    Friend gintSymbolForeColor As Object
+    Friend Shared gintSymbolForeColor As Object
 
-    Friend gobjLoginUser As Object
+    Friend Shared gobjLoginUser As Object
 
-    Friend gs_strSeriesOrder As Object
+    Friend Shared gs_strSeriesOrder As Object
 
-    Friend gstrAddMwNoOfExpiry As Object
+    Friend Shared gstrAddMwNoOfExpiry As Object
 
-    Friend gstrAddmwNoOfStrikePrice As Object
+    Friend Shared gstrAddmwNoOfStrikePrice As Object
 
-    Friend gstrCorrectionPriceInterval As Object
+    Friend Shared gstrCorrectionPriceInterval As Object
 
-    Friend gstrCorrectionPriceTick As Object
+    Friend Shared gstrCorrectionPriceTick As Object
 
-    Friend gstrDefaultHeaderFont As Object
+    Friend Shared gstrDefaultHeaderFont As Object
 
-    Friend gstrGridEditableButtonColor As Object
+    Friend Shared gstrGridEditableButtonColor As Object
 
-    Friend gstrGridLockedButtonColor As Object
+    Friend Shared gstrGridLockedButtonColor As Object
 
-    Friend gstrMarketWatchContainerHeaderFont As Object
+    Friend Shared gstrMarketWatchContainerHeaderFont As Object
 
-    Friend gstrMarketWatchHeaderFont As Object
+    Friend Shared gstrMarketWatchHeaderFont As Object
 
-    Friend gstrOrdSettingsMap As Object() = New Object(99) {}
+    Friend Shared gstrOrdSettingsMap As Object() = New Object(99) {}
 
-    Friend gstrPortfolioHeaderFont As Object
+    Friend Shared gstrPortfolioHeaderFont As Object
 
-    Friend gstrRiskMgmntBuyValueColor As Object
+    Friend Shared gstrRiskMgmntBuyValueColor As Object
 
-    Friend gstrRiskMgmntNetValueColor As Object
+    Friend Shared gstrRiskMgmntNetValueColor As Object
 
-    Friend gstrRiskMgmntProfitColor As Object
+    Friend Shared gstrRiskMgmntProfitColor As Object
 
-    Friend gstrRiskMgmntSaleValueColor As Object
+    Friend Shared gstrRiskMgmntSaleValueColor As Object
 
-    Friend gstrSubUserId As Object
+    Friend Shared gstrSubUserId As Object
 
-    Friend gv_strMsgBoardFont As Object
+    Friend Shared gv_strMsgBoardFont As Object
 
-    Friend HideChartIndices As Object
+    Friend Shared HideChartIndices As Object
 
-    Friend HideFunctionButtons As Object
+    Friend Shared HideFunctionButtons As Object
 
-    Friend HideStaticNotifications As Object
+    Friend Shared HideStaticNotifications As Object
 
-    Friend HideStatusBar As Object
+    Friend Shared HideStatusBar As Object
 
-    Friend HideSymbolCodeOnChart As Object
+    Friend Shared HideSymbolCodeOnChart As Object
 
-    Friend HighContrastTheme As Object
+    Friend Shared HighContrastTheme As Object
 
-    Friend highlightgroupbox As Object
+    Friend Shared highlightgroupbox As Object
 
-    Friend HoverColorB As Object
+    Friend Shared HoverColorB As Object
 
-    Friend HoverColorG As Object
+    Friend Shared HoverColorG As Object
 
-    Friend HoverColorR As Object
+    Friend Shared HoverColorR As Object
 
-    Friend IncludeIntradayOrderSquareOffTime As Object
+    Friend Shared IncludeIntradayOrderSquareOffTime As Object
 
-    Friend Sub InitializeComponent(ByVal ParamArray args() As Object)
+    Friend Shared Sub InitializeComponent(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Sub InitializeSettings(ByVal ParamArray args() As Object)
+    Friend Shared Sub InitializeSettings(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend InstantSeachDuration As Object
+    Friend Shared InstantSeachDuration As Object
 
-    Friend InstantSearchEnabled As Object
+    Friend Shared InstantSearchEnabled As Object
 
-    Friend InterestRate As Object
+    Friend Shared InterestRate As Object
 
-    Friend IsLTPandChangeFromExchange As Object
+    Friend Shared IsLTPandChangeFromExchange As Object
 
-    Friend IsSettingsSaved As Object
+    Friend Shared IsSettingsSaved As Object
 
-    Friend IsShoSelBut As Object
+    Friend Shared IsShoSelBut As Object
 
-    Friend Function isSupportedFont(ByVal ParamArray args() As Object) As Object
+    Friend Shared Function isSupportedFont(ByVal ParamArray args() As Object) As Object
         Return Nothing
     End Function
 
-    Friend IsTransPop As Object
+    Friend Shared IsTransPop As Object
 
-    Friend IsTransPopDOM As Object
+    Friend Shared IsTransPopDOM As Object
 
-    Friend Function isValidFont(ByVal ParamArray args() As Object) As Object
+    Friend Shared Function isValidFont(ByVal ParamArray args() As Object) As Object
         Return Nothing
     End Function
 
-    Friend KeepTradeTickerSetting As Object
+    Friend Shared KeepTradeTickerSetting As Object
 
-    Friend ListFont As Object
+    Friend Shared ListFont As Object
 
-    Friend ListLayout As Object
+    Friend Shared ListLayout As Object
 
-    Friend listMultiLegMW As Object
+    Friend Shared listMultiLegMW As Object
 
-    Friend MargingPlusBackColor As Object
+    Friend Shared MargingPlusBackColor As Object
 
-    Friend MarketCaptionBackColor As Object
+    Friend Shared MarketCaptionBackColor As Object
 
-    Friend MaxOrderQuantity As Object
+    Friend Shared MaxOrderQuantity As Object
 
-    Friend MaxOrderValue As Object
+    Friend Shared MaxOrderValue As Object
 
-    Friend MessageBoxFontSize As Object
+    Friend Shared MessageBoxFontSize As Object
 
-    Friend Sub mn_LoadUserIDsAndPasswords(ByVal ParamArray args() As Object)
+    Friend Shared Sub mn_LoadUserIDsAndPasswords(ByVal ParamArray args() As Object)
     End Sub
 
     Friend Const MSG_CSTM As String = "MSG_CSTM"
 
-    Friend MultiLegMWCount As Object
+    Friend Shared MultiLegMWCount As Object
 
-    Friend nmbInstnSearchDuration As Object
+    Friend Shared nmbInstnSearchDuration As Object
 
-    Friend nmbUserSearchDelay As Object
+    Friend Shared nmbUserSearchDelay As Object
 
-    Friend Sub NotifyErrorToUser(ByVal ParamArray args() As Object)
+    Friend Shared Sub NotifyErrorToUser(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend numScripSearchIntervalInMilliSeconds As Object
+    Friend Shared numScripSearchIntervalInMilliSeconds As Object
 
-    Friend numUserSearchIntervalInMilliSeconds As Object
+    Friend Shared numUserSearchIntervalInMilliSeconds As Object
 
-    Friend objBackOffice As Object
+    Friend Shared objBackOffice As Object
 
-    Friend OpenInNewWindow As Object
+    Friend Shared OpenInNewWindow As Object
 
-    Friend OpenWatchListInNewTab As Object
+    Friend Shared OpenWatchListInNewTab As Object
 
-    Friend OrderSettings As Object
+    Friend Shared OrderSettings As Object
 
-    Friend rdoGTCOptnDminCnfgOutsd_Mkt_WrnngMsg As Object
+    Friend Shared rdoGTCOptnDminCnfgOutsd_Mkt_WrnngMsg As Object
 
-    Friend rdoMrktWtchMqt As Object
+    Friend Shared rdoMrktWtchMqt As Object
 
-    Friend rdoMrktWtchPltfrm As Object
+    Friend Shared rdoMrktWtchPltfrm As Object
 
-    Friend rdoMrktWtchUsr As Object
+    Friend Shared rdoMrktWtchUsr As Object
 
-    Friend rdoOpenInNewWindow As Object
+    Friend Shared rdoOpenInNewWindow As Object
 
-    Friend Sub refreshColorSettings(ByVal ParamArray args() As Object)
+    Friend Shared Sub refreshColorSettings(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend RefreshWatchlistSetting As Object
+    Friend Shared RefreshWatchlistSetting As Object
 
-    Friend RenmeRioListview As Object
+    Friend Shared RenmeRioListview As Object
 
-    Friend Sub ResetEventListWindowSettings(ByVal ParamArray args() As Object)
+    Friend Shared Sub ResetEventListWindowSettings(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Sub ResetUserSettings(ByVal ParamArray args() As Object)
+    Friend Shared Sub ResetUserSettings(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend ResourceCommon As Object
+    Friend Shared ResourceCommon As Object
 
-    Friend rowDataSample1 As Object
+    Friend Shared rowDataSample1 As Object
 
-    Friend rowDataSample2 As Object
+    Friend Shared rowDataSample2 As Object
 
-    Friend rowDataSample3 As Object
+    Friend Shared rowDataSample3 As Object
 
-    Friend rowDataSample4 As Object
+    Friend Shared rowDataSample4 As Object
 
-    Friend Sub SaveBookSpreadsheetSettings(ByVal ParamArray args() As Object)
+    Friend Shared Sub SaveBookSpreadsheetSettings(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Sub SaveLoginDefaultPortfolio(ByVal ParamArray args() As Object)
+    Friend Shared Sub SaveLoginDefaultPortfolio(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Sub SaveNotification(ByVal ParamArray args() As Object)
+    Friend Shared Sub SaveNotification(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Sub SaveOrderSetting(ByVal ParamArray args() As Object)
+    Friend Shared Sub SaveOrderSetting(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Sub SavePortfolioSettings(ByVal ParamArray args() As Object)
+    Friend Shared Sub SavePortfolioSettings(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Sub SaveWatchListSettings(ByVal ParamArray args() As Object)
+    Friend Shared Sub SaveWatchListSettings(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend SaveWindowLayout As Object
+    Friend Shared SaveWindowLayout As Object
 
-    Friend SearchBarcolor As Object
+    Friend Shared SearchBarcolor As Object
 
-    Friend SearchByFirstName As Object
+    Friend Shared SearchByFirstName As Object
 
-    Friend SearchByLastName As Object
+    Friend Shared SearchByLastName As Object
 
-    Friend SearchByLoginId As Object
+    Friend Shared SearchByLoginId As Object
 
-    Friend SearchResultColor As Object
+    Friend Shared SearchResultColor As Object
 
-    Friend Sub SetClientBuyBackColor(ByVal ParamArray args() As Object)
+    Friend Shared Sub SetClientBuyBackColor(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Sub SetClientPriceBackColor(ByVal ParamArray args() As Object)
+    Friend Shared Sub SetClientPriceBackColor(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Sub SetClientQtyBackColor(ByVal ParamArray args() As Object)
+    Friend Shared Sub SetClientQtyBackColor(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Sub SetClientSellBackColor(ByVal ParamArray args() As Object)
+    Friend Shared Sub SetClientSellBackColor(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Sub SetDetachIconVisibility(ByVal ParamArray args() As Object)
+    Friend Shared Sub SetDetachIconVisibility(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend SetStatusMessage As Object
+    Friend Shared SetStatusMessage As Object
 
-    Friend ShowAlertToUser As Object
+    Friend Shared ShowAlertToUser As Object
 
-    Friend ShowAllSymbols As Object
+    Friend Shared ShowAllSymbols As Object
 
-    Friend showBlotter As Object
+    Friend Shared showBlotter As Object
 
-    Friend ShowBuySellToggle As Object
+    Friend Shared ShowBuySellToggle As Object
 
-    Friend ShowChartInWindow As Object
+    Friend Shared ShowChartInWindow As Object
 
-    Friend ShowDetachIcon As Object
+    Friend Shared ShowDetachIcon As Object
 
-    Friend ShowFloatingIntradayOrderAlert As Object
+    Friend Shared ShowFloatingIntradayOrderAlert As Object
 
-    Friend ShowIntradayOrderProfitLoss As Object
+    Friend Shared ShowIntradayOrderProfitLoss As Object
 
-    Friend ShowListImages As Object
+    Friend Shared ShowListImages As Object
 
-    Friend ShowOrderConfirmationPopupForWebTrading As Object
+    Friend Shared ShowOrderConfirmationPopupForWebTrading As Object
 
-    Friend showOrderGroup As Object
+    Friend Shared showOrderGroup As Object
 
-    Friend ShowRoutingExchange As Object
+    Friend Shared ShowRoutingExchange As Object
 
-    Friend ShowSubmittedGTTPopup As Object
+    Friend Shared ShowSubmittedGTTPopup As Object
 
-    Friend ShowVolumeInShares As Object
+    Friend Shared ShowVolumeInShares As Object
 
-    Friend SortAscending As Object
+    Friend Shared SortAscending As Object
 
-    Friend strColorUserSettings As Object
+    Friend Shared strColorUserSettings As Object
 
-    Friend strNOTIFICATION_CONTROL_NAME As Object
+    Friend Shared strNOTIFICATION_CONTROL_NAME As Object
 
-    Friend tabpagesettings As Object
+    Friend Shared tabpagesettings As Object
 
-    Friend tcUserSettings As Object
+    Friend Shared tcUserSettings As Object
 
-    Friend tltSearchBarHelpText As Object
+    Friend Shared tltSearchBarHelpText As Object
 
-    Friend TTSEnabled As Object
+    Friend Shared TTSEnabled As Object
 
-    Friend txtmaxqty As Object
+    Friend Shared txtmaxqty As Object
 
-    Friend TxtMessageCount As Object
+    Friend Shared TxtMessageCount As Object
 
-    Friend UCCon As Object
+    Friend Shared UCCon As Object
 
-    Friend ucConParamUC As Object
+    Friend Shared ucConParamUC As Object
 
-    Friend UseListColors As Object
+    Friend Shared UseListColors As Object
 
-    Friend UserSearchDuration As Object
+    Friend Shared UserSearchDuration As Object
 
-    Friend WatchlistBackColor As Object
+    Friend Shared WatchlistBackColor As Object
 
-    Friend WatchlistFont As Object
+    Friend Shared WatchlistFont As Object
 
-    Friend ZoomWindow As Object
+    Friend Shared ZoomWindow As Object
 
 End Class

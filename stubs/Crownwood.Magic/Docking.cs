@@ -113,3 +113,8 @@ namespace Crownwood.Magic.Common
     public enum VisualStyle { IDE, Plain }
 }
 
+namespace Crownwood.Magic.Menus
+{
+    /// <summary>The docking context menu, which the stand-in does not show.</summary>
+    public class PopupMenu { }
+}

@@ -139,38 +139,20 @@ Partial Public Class frmMDI
     Private Sub ShowMarketMovement(ByVal e As KeyEventArgs)
         OpenMenuWindow(Of frmListMarketByMovement)()
     End Sub
-    Private Sub OpenUserSettings(ByVal e As KeyEventArgs, ByVal pblnConnectionTab As Boolean)
-        OpenMenuWindow(Of frmUserSettings)()
-    End Sub
     Private Sub OpenListMTM(ByVal e As KeyEventArgs)
         OpenMenuWindow(Of frmListMTM)()
-    End Sub
-    Private Sub OpenListTradingRights(ByVal e As KeyEventArgs)
-        OpenMenuWindow(Of frmListTradingRights)()
     End Sub
     Private Sub OpenListTradingLimits(ByVal e As KeyEventArgs)
         OpenRightLimits(e)
     End Sub
-    Private Sub OpenIPAddress(ByVal e As KeyEventArgs)
-        OpenMenuWindow(Of frmMaintainIPAddress)()
-    End Sub
-    Private Sub OpenUserDepositNew(ByVal e As KeyEventArgs)
-        OpenMenuWindow(Of frmUserDeposit)()
-    End Sub
     Private Sub OpenOptionsCalculator(ByVal e As KeyEventArgs)
         OpenMenuWindow(Of frmOptionAid)()
-    End Sub
-    Private Sub OpenUserAlertDetails(ByVal e As KeyEventArgs)
-        OpenMenuWindow(Of frmUserAlerts)()
     End Sub
     Private Sub OpenUserAlertMessages(ByVal e As KeyEventArgs)
         OpenAdminUserAlertMessages(e)
     End Sub
     Private Sub OpenUserMessages(ByVal e As KeyEventArgs)
         OpenMessages()
-    End Sub
-    Private Sub OpenUserRiskPreferences()
-        OpenMenuWindow(Of frmListRiskPreferences)()
     End Sub
     Private Sub OpenAdminReport(ByVal e As KeyEventArgs)
         ExchangeAdminReportKey(e)
@@ -189,12 +171,6 @@ Partial Public Class frmMDI
     End Sub
     Private Sub OpenBasketOrderMaintance(ByVal e As KeyEventArgs)
         OpenCreateBasket(e)
-    End Sub
-    Private Sub OpenUserDetails(ByVal e As KeyEventArgs)
-        OpenMenuWindow(Of frmUser)()
-    End Sub
-    Private Sub OpenUserGroups(ByVal e As KeyEventArgs)
-        OpenGroupUsers(e)
     End Sub
     Private Sub OpenDP(ByVal e As KeyEventArgs)
         OpenDPAccount(e)
@@ -267,9 +243,6 @@ Partial Public Class frmMDI
         If 큕.Globals.gfrmOrders Is Nothing OrElse 큕.Globals.gfrmOrders.IsDisposed Then 큕.Globals.gfrmOrders = New frmListOrders()
         큕.Globals.gfrmOrders.Owner = Me
         큕.Globals.gfrmOrders.OpenOrderList(e)
-    End Sub
-    Private Sub OpenPaymentsList(ByVal e As KeyEventArgs)
-        OpenMenuWindow(Of frmListUserDeposit)()
     End Sub
     Private Sub OpenOptionChain()
         NoWindow("OptionChain")

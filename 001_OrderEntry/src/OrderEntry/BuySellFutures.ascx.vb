@@ -218,12 +218,12 @@ Partial Public Class BuySellFuturesControl
 
                 ' Each setting must hold text CBool accepts; anything else throws out of this
                 ' handler, which has no Catch.
-                If Not String.IsNullOrEmpty(objDOrdEntry.OrderPrefSettings.Item(8).Trim) Then
-                    blnConfirmOrd = CBool(objDOrdEntry.OrderPrefSettings.Item(8).Trim)
+                If Not String.IsNullOrEmpty(objDOrdEntry.OrderPrefSettings(8).Trim) Then
+                    blnConfirmOrd = CBool(objDOrdEntry.OrderPrefSettings(8).Trim)
                 End If
 
-                If Not String.IsNullOrEmpty(objDOrdEntry.OrderPrefSettings.Item(10).Trim) Then
-                    blnCfrmtnWndwChkd = CBool(objDOrdEntry.OrderPrefSettings.Item(10).Trim)
+                If Not String.IsNullOrEmpty(objDOrdEntry.OrderPrefSettings(10).Trim) Then
+                    blnCfrmtnWndwChkd = CBool(objDOrdEntry.OrderPrefSettings(10).Trim)
                 End If
 
                 ' Two key schemes exist. While setting 10 is false, Enter or Ctrl submits.
@@ -259,12 +259,12 @@ Partial Public Class BuySellFuturesControl
                     Dim strOptCfrmBuy As String = RegionalStrings.Instance.DefaultDateTime()
                     Dim strOptcfrmSell As String = RegionalStrings.Instance.DefaultDateTime()
 
-                    If Not String.IsNullOrEmpty(objDOrdEntry.OrderPrefSettings.Item(12).Trim) Then
-                        strOptcfrmSell = objDOrdEntry.OrderPrefSettings.Item(12).Trim
+                    If Not String.IsNullOrEmpty(objDOrdEntry.OrderPrefSettings(12).Trim) Then
+                        strOptcfrmSell = objDOrdEntry.OrderPrefSettings(12).Trim
                     End If
 
-                    If Not String.IsNullOrEmpty(objDOrdEntry.OrderPrefSettings.Item(11).Trim) Then
-                        strOptCfrmBuy = objDOrdEntry.OrderPrefSettings.Item(11).Trim
+                    If Not String.IsNullOrEmpty(objDOrdEntry.OrderPrefSettings(11).Trim) Then
+                        strOptCfrmBuy = objDOrdEntry.OrderPrefSettings(11).Trim
                     End If
 
                     If strOptCfrmBuy.Trim.Length > 0 AndAlso strOptcfrmSell.Trim.Length > 0 Then

@@ -178,8 +178,14 @@ Partial Class BuySellFuturesControl
 
     Friend WithEvents cmdSend As New GUI.cmpTextbox
 
-    Friend Sub CntrlSelector(ByVal sender As Object, ByVal e As EventArgs)
-    End Sub
+    ''' <summary>
+    ''' The contract selector of the designer, under the name the entry code reads it by.
+    ''' </summary>
+    Friend ReadOnly Property CntrlSelector As ContractSelector.ContractSelector
+        Get
+            Return cmpContractSelector
+        End Get
+    End Property
 
     Friend ComboExpiry_SelectedIndexChanged As Object() = New Object(99) {}
 
@@ -587,9 +593,14 @@ Partial Class BuySellFuturesControl
         Public Const Symbol As String = "Symbol"
     End Class
 
-    Friend NotInheritable Class ScriptCode
-        Public Const Symbol As String = "Symbol"
-    End Class
+    ''' <summary>
+    ''' The chosen contract, read from the designer's contract selector.
+    ''' </summary>
+    Friend ReadOnly Property ScriptCode As ContractSelector.ContractSelector
+        Get
+            Return cmpContractSelector
+        End Get
+    End Property
 
     Friend Sub SetClientType()
     End Sub
@@ -808,6 +819,52 @@ Partial Class BuySellFuturesControl
     Friend WithEvents 큱 As New GUI.cmpTextbox
 
     Friend WithEvents 큲 As New GUI.cmpTextbox
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    Friend WithEvents cboExchg As New GUI.cmpCombobox
+    Friend WithEvents cboTimeFrc As New GUI.cmpCombobox
+    Friend WithEvents cmbScripType As New GUI.cmpCombobox
+    Friend WithEvents dtExpireDt As New DateTimePicker
+    Friend WithEvents txtTimeFrceDate As New GUI.cmpTextbox
+    Friend WithEvents buyPrice As New GUI.cmpTextbox
+    Friend WithEvents txtTtlTrdQty As New GUI.cmpTextbox
+    Friend WithEvents txtMktPro As New GUI.cmpTextbox
+    Friend WithEvents txtDisQty As New GUI.cmpTextbox
+    Friend WithEvents txtPin As New GUI.cmpTextbox
+    Friend WithEvents txtOrdNum As New GUI.cmpTextbox
+    Friend WithEvents txtEOS As New GUI.cmpTextbox
+    Friend WithEvents txtPortfName As New GUI.cmpTextbox
+    Friend WithEvents mtxtQuantity As New GUI.cmpTextbox
+    Friend WithEvents btnAmend As New GUI.cmpButton
+
+    ''' <summary>
+    ''' Least time in milliseconds between two accepted submit keys.
+    ''' </summary>
+    Friend delayValueTime As Long
+
+    ''' <summary>
+    ''' Exchange and market ids from their names.
+    ''' </summary>
+    Private ReadOnly Property EnumConversion As Utilities.UtilitiesHelper.UtilityEMS
+        Get
+            Return Utilities.UtilitiesHelper.UtilityEMS.GetInstance
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Brings the order object of the submit path up to the screen: the entry the control works
+    ''' on, with the contract chosen in the selector.
+    ''' </summary>
+    Private Sub SetOrderObjectAttributes()
+        objDOrdEntry = objDerivOrdEntry
+        If objDOrdEntry Is Nothing Then Exit Sub
+        objDOrdEntry.InstrumentName = cmpContractSelector.InstrumentName
+        objDOrdEntry.ExpiryDate = cmpContractSelector.ExpiryDate
+        objDOrdEntry.StrikePrice = cmpContractSelector.DisplayStrikePrice
+        objDOrdEntry.OptionType = cmpContractSelector.OptionType
+    End Sub
 
 End Class
 

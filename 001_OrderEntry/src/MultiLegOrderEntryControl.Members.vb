@@ -13,19 +13,17 @@ Partial Class MultiLegOrderEntryControl
 
     Friend Const COMMON_CONTRACT As String = "COMMON_CONTRACT"
 
-    Friend Const DisclosedVolume As String = "DisclosedVolume"
+    Friend WithEvents DisclosedVolume As New GUI.cmpTextbox
 
     Friend enumLMMFEDealerHoliday As Object
 
-    Friend NotInheritable Class ExchangeControl
-        Public Const TextChanged As String = "TextChanged"
-    End Class
+    Friend WithEvents ExchangeControl As New GUI.cmpCombobox
 
-    Friend Const ExpBtnCashBrowse As String = "ExpBtnCashBrowse"
+    Friend WithEvents ExpBtnCashBrowse As New GUI.cmpTextbox
 
     Friend WithEvents ExpBtnDerBrowse As New GUI.cmpTextbox
 
-    Friend Const ExpCutControl As String = "ExpCutControl"
+    Friend WithEvents ExpCutControl As New GUI.cmpTextbox
 
     Friend Const fColon As String = ":"
 
@@ -115,7 +113,7 @@ Partial Class MultiLegOrderEntryControl
 
     Friend objUserDetail As Object
 
-    Friend Const Quantity As String = "Quantity"
+    Friend WithEvents Quantity As New GUI.cmpTextbox
 
     Friend Sub SendToServer(Optional ByVal p1 As Object = Nothing)
     End Sub
@@ -128,9 +126,9 @@ Partial Class MultiLegOrderEntryControl
 
     Friend WithEvents SymbolControl3 As New GUI.cmpTextbox
 
-    Friend Const SymbolControl4 As String = "SymbolControl4"
+    Friend WithEvents SymbolControl4 As New GUI.cmpTextbox
 
-    Friend Const SymbolControl5 As String = "SymbolControl5"
+    Friend WithEvents SymbolControl5 As New GUI.cmpTextbox
 
     Friend WithEvents SymbolControl6 As New GUI.cmpTextbox
 

@@ -20,7 +20,10 @@ Partial Class frmFastOrderEntryPanel
 
     Friend Const ApplicationTitle As String = "ApplicationTitle"
 
-    Friend ApplicationYesNoMessageBox As Object() = New Object(99) {}
+    ''' <summary>Asks the user a yes/no question over the panel.</summary>
+    Friend Function ApplicationYesNoMessageBox(ByVal pobjOwner As IWin32Window, ByVal pstrText As String, ByVal pstrCaption As String, ByVal penmButtons As MessageBoxButtons, ByVal penmIcon As MessageBoxIcon) As DialogResult
+        Return MessageBox.Show(pobjOwner, pstrText, pstrCaption, penmButtons, penmIcon)
+    End Function
 
     Friend arrStrControlValues As Object() = New Object(99) {}
 

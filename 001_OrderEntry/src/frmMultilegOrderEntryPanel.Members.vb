@@ -244,11 +244,16 @@ Partial Class frmMultilegOrderEntryPanel
         Public Const UserLoginId As String = "UserLoginId"
     End Class
 
+    ''' <summary>The signed-in user's exchange tables and order preferences.</summary>
     Friend NotInheritable Class MyCurrentUserData
-        Public Const ClientExchangeDetail As String = "ClientExchangeDetail"
-        Public Const ExchangePrefrence As String = "ExchangePrefrence"
-        Public Const IsProtPercnTrue As String = "IsProtPercnTrue"
-        Public Const ValidateSubUserId As String = "ValidateSubUserId"
+        Public Shared ReadOnly Property ClientExchangeDetail As Utilities.UtilitiesHelper.UtilityEMS
+            Get
+                Return Utilities.UtilitiesHelper.UtilityEMS.GetInstance
+            End Get
+        End Property
+        Public Shared ExchangePrefrence As Long
+        Public Shared IsProtPercnTrue As Boolean
+        Public Shared ValidateSubUserId As Boolean
     End Class
 
     Friend NO_ERROR As String = String.Empty
@@ -297,8 +302,34 @@ Partial Class frmMultilegOrderEntryPanel
 
     Friend Const SkipForeColorOverride As String = "SkipForeColorOverride"
 
+    ''' <summary>
+    ''' The texts of the panel's client-code list. The table's text is not in the tree: each member
+    ''' returns a fixed placeholder made from its own name.
+    ''' </summary>
     Friend NotInheritable Class StringData
-        Public Const TextValues As String = "TextValues"
+        Friend NotInheritable Class TextValues
+            Public Shared Function CpCodeColumn() As String
+                Return NameOf(CpCodeColumn)
+            End Function
+            Public Shared Function CpCodeFilterBackOffice() As String
+                Return NameOf(CpCodeFilterBackOffice)
+            End Function
+            Public Shared Function CpCodeFilterDefaultBackOffice() As String
+                Return NameOf(CpCodeFilterDefaultBackOffice)
+            End Function
+            Public Shared Function CpCodeFilterExchange() As String
+                Return NameOf(CpCodeFilterExchange)
+            End Function
+            Public Shared Function CpCodeFilterMarket() As String
+                Return NameOf(CpCodeFilterMarket)
+            End Function
+            Public Shared Function DefaultItem() As String
+                Return NameOf(DefaultItem)
+            End Function
+            Public Shared Function FilterClose() As String
+                Return NameOf(FilterClose)
+            End Function
+        End Class
     End Class
 
     Friend Sub SubscribeToken(Optional ByVal p1 As Object = Nothing)

@@ -3,7 +3,7 @@ namespace Constants
     /// <summary>
     /// This is the holder class for all web traffic constants.
     /// </summary>
-    public class OrderConstants
+    public partial class OrderConstants
     {
         /// <summary>
         /// Base path values for the web application and its static assets.

@@ -2,10 +2,13 @@ Namespace 큕
 Partial Friend Module Globals
 
     ''' <summary>
-    ''' The texts that the futures price entry reads as Globals.fn.X. The table's text is not in
-    ''' the tree: each member returns a fixed placeholder made from its own name.
+    ''' The string table a.fn as the files that import this namespace read it (fn.X, Globals.fn.X),
+    ''' with the texts that the futures price entry reads here alone. Their text is not in the
+    ''' tree: each of those returns a fixed placeholder made from its own name.
     ''' </summary>
     Friend NotInheritable Class fn
+        Inherits a.fn
+
         Public Shared ReadOnly Property cOT As String = NameOf(cOT)
         Public Shared ReadOnly Property deftext As String = NameOf(deftext)
         Public Shared ReadOnly Property emptytext As String = NameOf(emptytext)

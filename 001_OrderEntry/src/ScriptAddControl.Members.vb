@@ -108,4 +108,11 @@ Partial Class ScriptAddControl
         Return Nothing
     End Function
 
+    ''' <summary>The exchange and market tables that the control fills its lists from.</summary>
+    Private ReadOnly Property UtilityScript As Utilities.UtilitiesHelper.UtilityEMS
+        Get
+            Return Utilities.UtilitiesHelper.UtilityEMS.GetInstance
+        End Get
+    End Property
+
 End Class

@@ -329,7 +329,10 @@ Partial Class frmFastOrderEntryPanel
     Friend Sub ShowMessageBox(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing, Optional ByVal p4 As Object = Nothing, Optional ByVal p5 As Object = Nothing)
     End Sub
 
-    Friend strfill As Object() = New Object(99) {}
+    ''' <summary>A field of the fixed-width order message: the value, filled with spaces to the width.</summary>
+    Friend Function strfill(ByVal pobjValue As Object, ByVal pintWidth As Integer) As String
+        Return OrderEntry.BuySellCashControl.GetPaddedString(pobjValue, pintWidth)
+    End Function
 
     Friend WithEvents txrPrice As New GUI.cmpTextbox
 

@@ -536,9 +536,8 @@ Partial Class frmMultiLegMW_1
     Friend Sub mtmrGreekRefreshTimer_Elapsed(ByVal sender As Object, ByVal e As EventArgs)
     End Sub
 
-    Friend NotInheritable Class MultiLegMW1
-        Public Const CurCol As String = "CurCol"
-    End Class
+    ''' <summary>The window's multi-leg grid.</summary>
+    Friend WithEvents MultiLegMW1 As New MultiLegMW.MultiLegMW
 
     Friend Const MW_CAPTION As String = "MW_CAPTION"
 

@@ -277,24 +277,29 @@ Partial Class BuySellCashControl
         Return Nothing
     End Function
 
-    Friend Function GetExchangeId(Optional ByVal p1 As Object = Nothing) As Object
-        Return Nothing
+    ''' <summary>The id of an exchange from its name.</summary>
+    Friend Shared Function GetExchangeId(ByVal pstrExchange As String) As String
+        Return Utilities.UtilitiesHelper.UtilityEMS.GetInstance.GetExchangeId(pstrExchange)
     End Function
 
-    Friend Function GetLongExpiryDateForScript(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing) As Object
-        Return Nothing
+    ''' <summary>A contract's expiry date as the number that the exchange messages carry.</summary>
+    Friend Shared Function GetLongExpiryDateForScript(ByVal pintExchangeId As Integer, ByVal pstrExpiryDate As String, ByVal pintMarketId As Integer) As Long
+        Return Utilities.UtilitiesHelper.UtilityScript.GetInstance.GetLongExpiryDateForScript(pintExchangeId, pstrExpiryDate, pintMarketId)
     End Function
 
-    Friend Function GetMarketId(Optional ByVal p1 As Object = Nothing) As Object
-        Return Nothing
+    ''' <summary>The id of a market from its name.</summary>
+    Friend Shared Function GetMarketId(ByVal pstrMarket As String) As String
+        Return Utilities.UtilitiesHelper.UtilityEMS.GetInstance.GetMarketId(pstrMarket)
     End Function
 
-    Friend Function GetPaddedString(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing) As Object
-        Return Nothing
+    ''' <summary>A field of a fixed-width order message: the value, filled with spaces to the width.</summary>
+    Friend Shared Function GetPaddedString(ByVal pobjValue As Object, ByVal pintWidth As Integer) As String
+        Return CStr(pobjValue).PadRight(pintWidth)
     End Function
 
-    Friend Function GetSegmentId(Optional ByVal p1 As Object = Nothing) As Object
-        Return Nothing
+    ''' <summary>The id of a segment from its name.</summary>
+    Friend Shared Function GetSegmentId(ByVal pstrSegment As String) As String
+        Return Utilities.UtilitiesHelper.UtilityEMS.GetInstance.GetSegmentId(pstrSegment)
     End Function
 
     Friend Sub GetTimeAndSalesData()

@@ -87,7 +87,7 @@ Partial Class frmFastOrderEntryPanel
 
             ' A new order sends the destination exchange here, other modes the source stored on
             ' the order. The destination is then appended again in every mode.
-            If m_CashOrderInfo.Mode = BuySellCashControl.MODES.Entry Then
+            If m_CashOrderInfo.Mode = BuySellCashControl.MODES.Add Then
                 builder.Append(ex_udt)
             Else
                 builder.Append(m_CashOrderInfo.Source.Trim())
@@ -113,7 +113,7 @@ Partial Class frmFastOrderEntryPanel
             builder.Append(fn.BranchCode)
             builder.Append(fn.BranchCode)
             builder.Append(fn.Delimiter)
-            If m_CashOrderInfo.Mode = BuySellCashControl.MODES.Entry Then
+            If m_CashOrderInfo.Mode = BuySellCashControl.MODES.Add Then
                 builder.Append(fn.TradingId)
             Else
                 builder.Append(fn.ModifyTradingId)
@@ -124,7 +124,7 @@ Partial Class frmFastOrderEntryPanel
             builder.Append(fn.Delimiter)
 
             builder.Append(fn.ClientCode)
-            If m_CashOrderInfo.Mode = BuySellCashControl.MODES.Entry Then
+            If m_CashOrderInfo.Mode = BuySellCashControl.MODES.Add Then
                 builder.Append(fn.BranchCode)
             Else
                 builder.Append(m_CashOrderInfo.OrderNumber + fn.Delimiter)
@@ -198,7 +198,7 @@ Partial Class frmFastOrderEntryPanel
                 builder.Append(EOTODY_VALUE + fn.Delimiter)
             End If
 
-            If m_CashOrderInfo.Mode = BuySellCashControl.MODES.Entry Then
+            If m_CashOrderInfo.Mode = BuySellCashControl.MODES.Add Then
                 builder.Append(fn.BranchCode)
             Else
                 builder.Append(fn.Delimiter)

@@ -108,12 +108,12 @@ Namespace OrderEntry
                             If 퀻퀪.BuySellIndicator = Constants.General.BUY.ToUpper Then
                                 ' A zero or negative quote leaves dblMarketPrice at 0, so the
                                 ' chain below falls through to 퀻퀪.Price.
-                                If CDbl(Utilities.ContractInfoProcessor.GetAskPriceFromHash(퀻퀪.Token, 퀻퀪.ExchangeID, 퀻퀪.MarketID)) > 0.0 Then
-                                    dblMarketPrice = CDbl(Utilities.ContractInfoProcessor.GetAskPriceFromHash(퀻퀪.Token, 퀻퀪.ExchangeID, 퀻퀪.MarketID))
+                                If CDbl(MarketQuotes.Instance.GetAskPriceFromHash(퀻퀪.Token, 퀻퀪.ExchangeID, 퀻퀪.MarketID)) > 0.0 Then
+                                    dblMarketPrice = CDbl(MarketQuotes.Instance.GetAskPriceFromHash(퀻퀪.Token, 퀻퀪.ExchangeID, 퀻퀪.MarketID))
                                 End If
                             Else
-                                If CDbl(Utilities.ContractInfoProcessor.GetBidPriceFromHash(퀻퀪.Token, 퀻퀪.ExchangeID, 퀻퀪.MarketID)) > 0.0 Then
-                                    dblMarketPrice = CDbl(Utilities.ContractInfoProcessor.GetBidPriceFromHash(퀻퀪.Token, 퀻퀪.ExchangeID, 퀻퀪.MarketID))
+                                If CDbl(MarketQuotes.Instance.GetBidPriceFromHash(퀻퀪.Token, 퀻퀪.ExchangeID, 퀻퀪.MarketID)) > 0.0 Then
+                                    dblMarketPrice = CDbl(MarketQuotes.Instance.GetBidPriceFromHash(퀻퀪.Token, 퀻퀪.ExchangeID, 퀻퀪.MarketID))
                                 End If
                             End If
 
@@ -174,12 +174,12 @@ Namespace OrderEntry
                         If 퀻퀪.Mode = 1 Then
 
                             If 퀻퀪.BuySellIndicator = Constants.General.BUY.ToUpper Then
-                                If CDbl(Utilities.ContractInfoProcessor.GetAskPriceFromHash(퀻퀪.Token, 퀻퀪.ExchangeID, 퀻퀪.MarketID)) > 0.0 Then
-                                    dblMarketPrice = CDbl(Utilities.ContractInfoProcessor.GetAskPriceFromHash(퀻퀪.Token, 퀻퀪.ExchangeID, 퀻퀪.MarketID))
+                                If CDbl(MarketQuotes.Instance.GetAskPriceFromHash(퀻퀪.Token, 퀻퀪.ExchangeID, 퀻퀪.MarketID)) > 0.0 Then
+                                    dblMarketPrice = CDbl(MarketQuotes.Instance.GetAskPriceFromHash(퀻퀪.Token, 퀻퀪.ExchangeID, 퀻퀪.MarketID))
                                 End If
                             Else
-                                If CDbl(Utilities.ContractInfoProcessor.GetBidPriceFromHash(퀻퀪.Token, 퀻퀪.ExchangeID, 퀻퀪.MarketID)) > 0.0 Then
-                                    dblMarketPrice = CDbl(Utilities.ContractInfoProcessor.GetBidPriceFromHash(퀻퀪.Token, 퀻퀪.ExchangeID, 퀻퀪.MarketID))
+                                If CDbl(MarketQuotes.Instance.GetBidPriceFromHash(퀻퀪.Token, 퀻퀪.ExchangeID, 퀻퀪.MarketID)) > 0.0 Then
+                                    dblMarketPrice = CDbl(MarketQuotes.Instance.GetBidPriceFromHash(퀻퀪.Token, 퀻퀪.ExchangeID, 퀻퀪.MarketID))
                                 End If
                             End If
 
@@ -238,12 +238,12 @@ Namespace OrderEntry
                             If 퀻퀪.Mode = 1 Then
 
                                 If 퀻퀪.BuySellIndicator = Constants.General.BUY.ToUpper Then
-                                    If CDbl(Utilities.ContractInfoProcessor.GetAskPriceFromHash(퀻퀪.Token, 퀻퀪.ExchangeID, 퀻퀪.MarketID)) > 0.0 Then
-                                        dblMarketPrice = CDbl(Utilities.ContractInfoProcessor.GetAskPriceFromHash(퀻퀪.Token, 퀻퀪.ExchangeID, 퀻퀪.MarketID))
+                                    If CDbl(MarketQuotes.Instance.GetAskPriceFromHash(퀻퀪.Token, 퀻퀪.ExchangeID, 퀻퀪.MarketID)) > 0.0 Then
+                                        dblMarketPrice = CDbl(MarketQuotes.Instance.GetAskPriceFromHash(퀻퀪.Token, 퀻퀪.ExchangeID, 퀻퀪.MarketID))
                                     End If
                                 Else
-                                    If CDbl(Utilities.ContractInfoProcessor.GetBidPriceFromHash(퀻퀪.Token, 퀻퀪.ExchangeID, 퀻퀪.MarketID)) > 0.0 Then
-                                        dblMarketPrice = CDbl(Utilities.ContractInfoProcessor.GetBidPriceFromHash(퀻퀪.Token, 퀻퀪.ExchangeID, 퀻퀪.MarketID))
+                                    If CDbl(MarketQuotes.Instance.GetBidPriceFromHash(퀻퀪.Token, 퀻퀪.ExchangeID, 퀻퀪.MarketID)) > 0.0 Then
+                                        dblMarketPrice = CDbl(MarketQuotes.Instance.GetBidPriceFromHash(퀻퀪.Token, 퀻퀪.ExchangeID, 퀻퀪.MarketID))
                                     End If
                                 End If
 

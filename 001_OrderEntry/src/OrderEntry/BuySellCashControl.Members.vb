@@ -85,7 +85,7 @@ Partial Class BuySellCashControl
 
     Friend ReadOnly Property cmbExchange As GUI.cmpCombobox
         Get
-            Return cboExchange
+            Return ddlExchange
         End Get
     End Property
 
@@ -178,7 +178,7 @@ Partial Class BuySellCashControl
 
     Friend ReadOnly Property cmbxExchange As GUI.cmpCombobox
         Get
-            Return cboExchange
+            Return ddlExchange
         End Get
     End Property
 
@@ -188,7 +188,7 @@ Partial Class BuySellCashControl
         End Get
     End Property
 
-    Friend Sub cmpButton_Enter(ByVal sender As Object, ByVal e As EventArgs)
+    Friend Sub cmpButton_Enter(ByVal pstrMessage As String, ByVal pstrBuySellIndicator As String)
     End Sub
 
     Friend Const COMMON_FE_ASPX As String = "COMMON_FE_ASPX"
@@ -197,7 +197,7 @@ Partial Class BuySellCashControl
 
     Friend WithEvents CompName As New GUI.cmpTextbox
 
-    Friend Const ControlsDecisionTaken As String = "ControlsDecisionTaken"
+    Friend Event ControlsDecisionTaken(ByVal blnEnabledFlag As Boolean)
 
     Friend CP_CODE_AREA As String = String.Empty
 
@@ -305,10 +305,12 @@ Partial Class BuySellCashControl
     Friend Sub GetTimeAndSalesData()
     End Sub
 
-    Friend NotInheritable Class GetTxtBackOfficeId
-        Public Const SetTxtBackOfficeId As String = "SetTxtBackOfficeId"
-        Public Const SubUserDetail As String = "SubUserDetail"
-    End Class
+    ''' <summary>The back-office id box of the control.</summary>
+    Friend ReadOnly Property GetTxtBackOfficeId As LoginBackOfficeIdControl.BackOffice
+        Get
+            Return ctlBackOfficeId
+        End Get
+    End Property
 
     Friend GLOBAL_BUSINESS_LOGIC As Object
 
@@ -430,7 +432,7 @@ Partial Class BuySellCashControl
 
     Friend Const ORDER_ENTRY_PRICE As String = "ORDER_ENTRY_PRICE"
 
-    Friend Const OrderDecisionTaken As String = "OrderDecisionTaken"
+    Friend Event OrderDecisionTaken(ByVal blnEnabledFlag As Boolean)
 
     Friend Const OrderEntry_UsingTreeDropDown As String = "OrderEntry_UsingTreeDropDown"
 
@@ -463,9 +465,12 @@ Partial Class BuySellCashControl
 
     Friend Const SEGMENT_ID As String = "SEGMENT_ID"
 
-    Friend NotInheritable Class SessionUser
-        Public Shared LoginDetails As Object
-    End Class
+    ''' <summary>The signed-in user.</summary>
+    Friend ReadOnly Property SessionUser As Utilities.BusinessLogic
+        Get
+            Return mobjBusinessLogic
+        End Get
+    End Property
 
     Friend Sub SetControlTags()
     End Sub
@@ -483,7 +488,13 @@ Partial Class BuySellCashControl
 
     Friend strNULL As String = String.Empty
 
-    Friend SystemSettings As Object
+    ''' <summary>The screens' font settings.</summary>
+    Friend NotInheritable Class SystemSettings
+        ''' <summary>The family of the screens' default font.</summary>
+        Public Shared Function GetDefaultFont() As String
+            Return Utilities.ScreensConstants.DefaultFontFamilyName
+        End Function
+    End Class
 
     Friend Const TERM_CPCodeArea As String = "TERM_CPCodeArea"
 
@@ -623,6 +634,37 @@ Partial Class BuySellCashControl
     Friend Function 큲() As Object
         Return Nothing
     End Function
+
+    ''' <summary>The exchange list of the control.</summary>
+    Friend ReadOnly Property Exchange As GUI.cmpCombobox
+        Get
+            Return ddlExchange
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' The program's shared state as the order check reads it: the broadcast quotes, the signed-in
+    ''' user, the scrip tables, and whether orders go through the back office.
+    ''' </summary>
+    Private NotInheritable Class g
+        Public Shared ReadOnly Property GObjMarketData As MarketQuotes
+            Get
+                Return MarketQuotes.Instance
+            End Get
+        End Property
+        Public Shared ReadOnly Property GUser As Utilities.UtilitiesHelper.UtilityLoginDetails
+            Get
+                Return Utilities.UtilitiesHelper.UtilityLoginDetails.GETInstance
+            End Get
+        End Property
+        Public Shared ReadOnly Property GScriptDetails As Utilities.UtilitiesHelper.UtilityScript
+            Get
+                Return Utilities.UtilitiesHelper.UtilityScript.GetInstance
+            End Get
+        End Property
+        Public Shared CallbackConnection As Boolean
+        Public Shared IsConnectToBackOffice As Boolean
+    End Class
 
 End Class
 

@@ -26,8 +26,7 @@ Partial Public Class BuySellFuturesControl
 
 #Region "Get Set Propert"
 #Region "OrderInfo"
-
-    Public WithEvents OrderInfo As DerivativesOrderInfo
+    ' OrderInfo is the property of BuySellFuturesControl.vb (one member, built once).
 #End Region
 #End Region
 

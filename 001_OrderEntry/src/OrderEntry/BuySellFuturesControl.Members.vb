@@ -35,7 +35,7 @@ Partial Class BuySellFuturesControl
 
     Friend BOLTAuthenticate As Object
 
-    Friend Const BrokersComboBox As String = "BrokersComboBox"
+    Friend WithEvents BrokersComboBox As New GUI.cmpCombobox
 
     Friend WithEvents btnBrokerage As New GUI.cmpButton
 
@@ -455,10 +455,12 @@ Partial Class BuySellFuturesControl
 
     Friend WithEvents LoginBackOfficeId As New LoginBackOfficeIdControl.BackOffice
 
-    Friend NotInheritable Class LoginInfo
-        Public Shared EMS As Object
-        Public Shared LoginDetails As Object
-    End Class
+    ''' <summary>The exchange tables and the signed-in user, from the control's business logic.</summary>
+    Friend ReadOnly Property LoginInfo As Utilities.BusinessLogic
+        Get
+            Return m_objBusinessLogic
+        End Get
+    End Property
 
     ''' <summary>The latest quotes of the broadcast.</summary>
     Private ReadOnly Property MarketWatchHashTable As MarketQuotes
@@ -536,7 +538,7 @@ Partial Class BuySellFuturesControl
         Public Const ProductType As String = "ProductType"
     End Class
 
-    Friend Sub OrderSentHandler(ByVal sender As Object, ByVal e As EventArgs)
+    Friend Sub OrderSentHandler(ByVal pstrMessage As String, ByVal pstrBuySellIndicator As String)
     End Sub
 
     Friend NotInheritable Class PinFrameWork

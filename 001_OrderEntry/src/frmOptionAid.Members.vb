@@ -36,7 +36,7 @@ Partial Class frmOptionAid
     Friend Sub CloseNextWindow(Optional ByVal p1 As Object = Nothing)
     End Sub
 
-    Friend WithEvents cmbShareBroker As New ContractSelector.ContractSelector
+    Friend WithEvents cmbShareBroker As New Global.ContractSelector.ContractSelector
 
     Friend CurrentOptionAid As Object
 
@@ -134,42 +134,29 @@ Partial Class frmOptionAid
 
     Friend WithEvents nudTableStartSpot As New NumericUpDown
 
-    Friend NotInheritable Class NumericUpDown11
-        Public Const Maximum As String = "Maximum"
-    End Class
+    Friend WithEvents NumericUpDown11 As New NumericUpDown
 
-    Friend NotInheritable Class NumericUpDown12
-        Public Const Value As String = "Value"
-    End Class
+    Friend WithEvents NumericUpDown12 As New NumericUpDown
 
-    Friend NotInheritable Class NumericUpDown14
-        Public Const Value As String = "Value"
-    End Class
+    Friend WithEvents NumericUpDown14 As New NumericUpDown
 
-    Friend WithEvents NumericUpDown17 As New GUI.cmpTextbox
+    Friend WithEvents NumericUpDown17 As New NumericUpDown
 
-    Friend WithEvents NumericUpDown18 As New GUI.cmpTextbox
+    Friend WithEvents NumericUpDown18 As New NumericUpDown
 
-    Friend WithEvents NumericUpDown2 As New GUI.cmpTextbox
+    Friend WithEvents NumericUpDown2 As New NumericUpDown
 
-    Friend NotInheritable Class NumericUpDown3
-        Public Const Maximum As String = "Maximum"
-    End Class
+    Friend WithEvents NumericUpDown3 As New NumericUpDown
 
-    Friend WithEvents NumericUpDown4 As New GUI.cmpTextbox
+    Friend WithEvents NumericUpDown4 As New NumericUpDown
 
     Friend WithEvents NumericUpDown5 As New NumericUpDown
 
-    Friend NotInheritable Class NumericUpDown7
-        Public Const Maximum As String = "Maximum"
-        Public Const Value As String = "Value"
-    End Class
+    Friend WithEvents NumericUpDown7 As New NumericUpDown
 
-    Friend WithEvents NumericUpDown8 As New GUI.cmpTextbox
+    Friend WithEvents NumericUpDown8 As New NumericUpDown
 
-    Friend NotInheritable Class NumericUpDown9
-        Public Const Maximum As String = "Maximum"
-    End Class
+    Friend WithEvents NumericUpDown9 As New NumericUpDown
 
     Friend nupLTPnewHighestspot As Object
 
@@ -275,19 +262,13 @@ Partial Class frmOptionAid
 
     Friend WithEvents tpgEditablevalues As New GUI.cmpTextbox
 
-    Friend NotInheritable Class TrackBar13
-        Public Const Value As String = "Value"
-    End Class
+    Friend WithEvents TrackBar13 As New TrackBar
 
-    Friend NotInheritable Class TrackBar14
-        Public Const Maximum As String = "Maximum"
-    End Class
+    Friend WithEvents TrackBar14 As New TrackBar
 
-    Friend WithEvents TrackBar15 As New GUI.cmpTextbox
+    Friend WithEvents TrackBar15 As New TrackBar
 
-    Friend NotInheritable Class TrackBar5
-        Public Const Maximum As String = "Maximum"
-    End Class
+    Friend WithEvents TrackBar5 As New TrackBar
 
     Friend trkDividendYield As Object
 
@@ -344,5 +325,26 @@ Partial Class frmOptionAid
     Friend 큔 As Object
 
     Friend 크 As Object
+
+    ''' <summary>The form's contract selector, under the name the option code reads it by.</summary>
+    Friend ReadOnly Property ContractSelector As Global.ContractSelector.ContractSelector
+        Get
+            Return cmbShareBroker
+        End Get
+    End Property
+
+    ''' <summary>The exchange and market tables.</summary>
+    Private ReadOnly Property UtilityEMS As Utilities.UtilitiesHelper.UtilityEMS
+        Get
+            Return Utilities.UtilitiesHelper.UtilityEMS.GetInstance
+        End Get
+    End Property
+
+    ''' <summary>The scrip tables.</summary>
+    Private ReadOnly Property UtilityScript As Utilities.UtilitiesHelper.UtilityScript
+        Get
+            Return Utilities.UtilitiesHelper.UtilityScript.GetInstance
+        End Get
+    End Property
 
 End Class

@@ -63,7 +63,7 @@ Partial Class frmOrderSlicing
 
     Friend Const CONTINUOUS_SLICING_MESSAGE_COUNT As String = "CONTINUOUS_SLICING_MESSAGE_COUNT"
 
-    Friend Const ControlLoaded As String = "ControlLoaded"
+    Friend Event ControlLoaded(ByVal sender As Object, ByVal e As EventArgs)
 
     Friend dicDataPoints As Object() = New Object(99) {}
 
@@ -77,7 +77,7 @@ Partial Class frmOrderSlicing
 
     Friend WithEvents dtpStartTimeTimeDate As New DateTimePicker
 
-    Friend Const EnableControls As String = "EnableControls"
+    Friend Event EnableControls(ByVal pblnEnable As Boolean)
 
     ''' <summary>The exchange and market tables of the user.</summary>
     Private ReadOnly Property ExchangeMaster As Utilities.UtilitiesHelper.UtilityEMS
@@ -203,10 +203,10 @@ Partial Class frmOrderSlicing
 
     Friend numSeconds As Object
 
-    Friend Sub OnCashOrderEntrySent(ByVal sender As Object, ByVal e As EventArgs)
+    Friend Sub OnCashOrderEntrySent(ByVal pstrMessage As String, ByVal pstrBuySellIndicator As String)
     End Sub
 
-    Friend Sub OnDerOrderEntrySent(ByVal sender As Object, ByVal e As EventArgs)
+    Friend Sub OnDerOrderEntrySent(ByVal pstrMessage As String, ByVal pstrBuySellIndicator As String)
     End Sub
 
     Friend Sub OnScriptCodeSelected(ByVal sender As Object, ByVal e As EventArgs)
@@ -234,7 +234,7 @@ Partial Class frmOrderSlicing
 
     Friend RSplitterC13 As Object() = New Object(99) {}
 
-    Friend Const ScriptCodeSelected As String = "ScriptCodeSelected"
+    Friend Event ScriptCodeSelected(ByVal sender As Object, ByVal e As EventArgs)
 
     Friend ScriptMaster As Object
 
@@ -274,6 +274,25 @@ Partial Class frmOrderSlicing
 
     Friend NotInheritable Class UserBackOfficeInfo
         Public Const UserBackOfficeId As String = "UserBackOfficeId"
+    End Class
+
+    ''' <summary>
+    ''' The texts of the slicing schedule, and the two of Utilities.CommonFunctions that the form
+    ''' reads under the same name (GUI and Utilities both hold a CommonFunctions). The schedule's
+    ''' texts are not in the tree: each is a placeholder made from its own name.
+    ''' </summary>
+    Private NotInheritable Class CommonFunctions
+        Public Const UtilityEmptyString As String = Utilities.CommonFunctions.UtilityEmptyString
+        Public Const UtilityRecordSplitKeyMarketValue As String = Utilities.CommonFunctions.UtilityRecordSplitKeyMarketValue
+        Public Const CONSTANT_SECONDS As String = "CONSTANT_SECONDS"
+        Public Const CONSTANT_MINUTES As String = "CONSTANT_MINUTES"
+        Public Const CONSTANT_HOURS As String = "CONSTANT_HOURS"
+        Public Const SCHEDULE_COMPLETED As String = "SCHEDULE_COMPLETED"
+        Public Const SCHEDULE_CANCELLED As String = "SCHEDULE_CANCELLED"
+        Public Const SCHEDULE_PARTIALLY_CANCELLED As String = "SCHEDULE_PARTIALLY_CANCELLED"
+        Public Const SCHEDULE_ID_COMPLETED As String = "SCHEDULE_ID_COMPLETED"
+        Public Const SCHEDULE_ID_CANCELLED As String = "SCHEDULE_ID_CANCELLED"
+        Public Const SCHEDULE_ID_PARTIALLY_CANCELLED As String = "SCHEDULE_ID_PARTIALLY_CANCELLED"
     End Class
 
 End Class

@@ -73,7 +73,7 @@ Partial Class frmFastOrderEntryPanel
     Friend Sub CheckDelivery(Optional ByVal p1 As Object = Nothing)
     End Sub
 
-    Friend WithEvents chkIndCW As New GUI.cmpCheckbox
+    Friend chkIndCW As Boolean
 
     Friend Sub chkProClient_CheckedChanged(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
     End Sub
@@ -106,7 +106,7 @@ Partial Class frmFastOrderEntryPanel
 
     Friend connectingAsClient As Boolean
 
-    Friend connectingAsClientPS As Boolean
+    Friend connectingAsClientPS As Form
 
     Friend connectingAsServer As Boolean
 
@@ -280,7 +280,7 @@ Partial Class frmFastOrderEntryPanel
 
     Friend WithEvents rdgBuy_Proff As New GUI.cmpCheckbox
 
-    Friend Sub readResponse(ByVal sender As Object, ByVal e As EventArgs)
+    Friend Sub readResponse(ByVal pstrResponse As String)
     End Sub
 
     Friend Sub ResetNRD()
@@ -387,7 +387,7 @@ Partial Class frmFastOrderEntryPanel
 
     Friend WithEvents ucPriceOrderTypeQualifiersReservedOrder As New Control
 
-    Friend Const UserAccountInfoFast As String = "UserAccountInfoFast"
+    Friend WithEvents UserAccountInfoFast As New GUI.cmpTextbox
 
     Friend Function validateForProtPercentage(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing) As Boolean
         Return Nothing
@@ -396,5 +396,10 @@ Partial Class frmFastOrderEntryPanel
     Friend Function ValidFormData() As Object
         Return Nothing
     End Function
+
+    Friend Const SPACE As String = " "
+
+    ''' <summary>The decimal point that a typed price gets when it has none.</summary>
+    Friend Const [DECIMAL] As String = "."
 
 End Class

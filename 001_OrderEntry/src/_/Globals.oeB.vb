@@ -26,5 +26,12 @@ Partial Friend Module Globals
         Public Shared ReadOnly Property zerotext As String = NameOf(zerotext)
     End Class
 
+    ''' <summary>The broadcast quotes, as the fast order entry reads them.</summary>
+    Friend ReadOnly Property CashMarketWatchControl As MarketQuotes
+        Get
+            Return MarketQuotes.Instance
+        End Get
+    End Property
+
 End Module
 End Namespace

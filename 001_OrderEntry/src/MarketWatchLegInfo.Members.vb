@@ -3,12 +3,12 @@
 ''' </summary>
 Partial Class MarketWatchLegInfo
 
-    Friend WithEvents exchange As New GUI.cmpTextbox
+    Friend WithEvents exchange As New GUI.cmpCombobox
 
-    Friend fields As Object
+    Friend WithEvents fields As New ListView
 
-    Friend WithEvents market As New GUI.cmpTextbox
+    Friend WithEvents market As New GUI.cmpCombobox
 
-    Friend textBox As Object
+    Friend WithEvents textBox As New GUI.cmpTextbox
 
 End Class

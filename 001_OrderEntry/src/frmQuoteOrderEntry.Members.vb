@@ -134,7 +134,7 @@ Partial Class frmQuoteOrderEntry
 
     Friend WithEvents CStrategy_Key As New GUI.cmpTextbox
 
-    Friend Const CStrategy_Name As String = "CStrategy_Name"
+    Friend WithEvents CStrategy_Name As New GUI.cmpTextbox
 
     Friend CTL_Derivative_Contract_Selection_combo_filter As Object
 
@@ -219,7 +219,8 @@ Partial Class frmQuoteOrderEntry
 
     Friend gstrActiveFormKey As String = String.Empty
 
-    Friend gStrategyColl As Object() = New Object(99) {}
+    ''' <summary>The running quote strategies, by key.</summary>
+    Friend Shared gStrategyColl As New Hashtable
 
     Friend GUIMain As Object
 
@@ -259,7 +260,7 @@ Partial Class frmQuoteOrderEntry
 
     Friend objOfflineScript As Object
 
-    Friend Sub OnOrderSent(ByVal sender As Object, ByVal e As EventArgs)
+    Friend Sub OnOrderSent(ByVal pstrMessage As String, ByVal pstrBuySellIndicator As String)
     End Sub
 
     Friend Const ORDERENTRY_CAPTION As String = "ORDERENTRY_CAPTION"
@@ -380,5 +381,12 @@ Partial Class frmQuoteOrderEntry
     Friend WithEvents ucDrvContractSelector As New ContractSelector.ContractSelector
 
     Friend WithEvents UnderlyingTextBox As New GUI.cmpTextbox
+
+    ''' <summary>The exchange and market tables.</summary>
+    Private ReadOnly Property UtilityEMS As Utilities.UtilitiesHelper.UtilityEMS
+        Get
+            Return Utilities.UtilitiesHelper.UtilityEMS.GetInstance
+        End Get
+    End Property
 
 End Class

@@ -272,7 +272,12 @@ Partial Class frmMultiLegMW_1
 
     Friend gintMaxScrips As Integer
 
-    Friend WithEvents glbl_strApplicationName As New GUI.cmpLabel
+    ''' <summary>The title of the window's messages.</summary>
+    Friend ReadOnly Property glbl_strApplicationName As String
+        Get
+            Return Application.ProductName
+        End Get
+    End Property
 
     Friend WithEvents glblDefault_Mw_Ltp As New GUI.cmpLabel
 
@@ -301,7 +306,7 @@ Partial Class frmMultiLegMW_1
 
     Friend gobjActiveMWForm As Object
 
-    Friend gobjColScriptRef As Object() = New Object(99) {}
+    Friend gobjColScriptRef As New Dictionary(Of String, Object)
 
     Friend gobjConnParams As Object
 
@@ -429,15 +434,27 @@ Partial Class frmMultiLegMW_1
 
     Friend Const KEY_SEPARATOR As String = "KEY_SEPARATOR"
 
+    ''' <summary>
+    ''' The window's message texts. Their text is not in the tree: each is a placeholder made from
+    ''' its own name.
+    ''' </summary>
     Friend NotInheritable Class Language
-        Public Const MultiLegMW1 As String = "MultiLegMW1"
-        Public Const SearchConstants As String = "SearchConstants"
+        Friend NotInheritable Class MultiLegMW1
+            Public Const NOT_A_DERIVATIVE As String = "NOT_A_DERIVATIVE"
+        End Class
+        Friend NotInheritable Class SearchConstants
+            Public Const CONTRACT_NOT_FOUND As String = "CONTRACT_NOT_FOUND"
+            Public Const NOT_A_DERIVATIVE_SCRIPT As String = "NOT_A_DERIVATIVE_SCRIPT"
+            Public Const RECORD_NOT_AVAILABLE As String = "RECORD_NOT_AVAILABLE"
+        End Class
     End Class
 
     Friend WithEvents lblSetColumn As New GUI.cmpLabel
 
     Friend NotInheritable Class LoadMessage
-        Public Const AllMessages As String = "AllMessages"
+        Friend NotInheritable Class AllMessages
+            Public Const RowPaintError As String = "RowPaintError"
+        End Class
     End Class
 
     Friend Sub LoadUserSelectedColors()
@@ -563,7 +580,7 @@ Partial Class frmMultiLegMW_1
     Friend Sub OpenAutoOrderExcel()
     End Sub
 
-    Friend Sub OpenMWInExcelAPI(ByVal sender As Object, ByVal e As EventArgs)
+    Friend Sub OpenMWInExcelAPI(ByVal pobjShow As Object)
     End Sub
 
     Friend Sub PositionToRef(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing, Optional ByVal p4 As Object = Nothing)

@@ -7,7 +7,13 @@ Partial Class frmMaintainArbritrageMarketWatch
 
     Friend Const BLANK_STRING As String = ""
 
-    Friend callXMLServerAndGetData As Object() = New Object(99) {}
+    ''' <summary>
+    ''' Sends a request to a servlet of the application server and returns its reply: the main
+    ''' window's GetDataFromServer, under the name this window calls it by.
+    ''' </summary>
+    Friend Function callXMLServerAndGetData(ByVal pstrServlet As String, ByVal pstrParameters() As String, ByVal pstrValues() As String, Optional ByVal pblnSecure As Boolean = False, Optional ByVal pobjDelegate As [Delegate] = Nothing, Optional ByVal pblnIsOrderBook As Boolean = False, Optional ByVal pstrOrderNumber As String = "") As String
+        Return modMDI.GetDataFromServer(pstrServlet, pstrParameters, pstrValues, pblnSecure, pobjDelegate, pblnIsOrderBook, pstrOrderNumber)
+    End Function
 
     Friend clsutilli As Object
 

@@ -86,7 +86,13 @@ Partial Class frmOrderSlicing
         End Get
     End Property
 
-    Friend ExecuteRequest As Object() = New Object(99) {}
+    ''' <summary>
+    ''' Sends a request to a servlet of the application server and returns its reply: the main
+    ''' window's GetDataFromServer, under the name this window calls it by.
+    ''' </summary>
+    Friend Function ExecuteRequest(ByVal pstrServlet As String, ByVal pstrParameters() As String, ByVal pstrValues() As String, Optional ByVal pblnSecure As Boolean = False, Optional ByVal pobjDelegate As [Delegate] = Nothing, Optional ByVal pblnIsOrderBook As Boolean = False, Optional ByVal pstrOrderNumber As String = "") As String
+        Return modMDI.GetDataFromServer(pstrServlet, pstrParameters, pstrValues, pblnSecure, pobjDelegate, pblnIsOrderBook, pstrOrderNumber)
+    End Function
 
     Friend Sub FillFundInformation(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
     End Sub

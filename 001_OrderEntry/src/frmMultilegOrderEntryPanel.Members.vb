@@ -23,7 +23,13 @@ Partial Class frmMultilegOrderEntryPanel
     Friend Sub btnbrowse_Click_WhenSelectFromWatchCash(ByVal sender As Object, ByVal e As EventArgs)
     End Sub
 
-    Friend btnSubmit_Click As Object() = New Object(99) {}
+    ''' <summary>
+    ''' The submit button. Its work is btnSubmitContract_Click, which the panel also calls under this
+    ''' name once a leg is loaded from the market watch.
+    ''' </summary>
+    Friend Sub btnSubmit_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSubmit.Click
+        btnSubmitContract_Click(sender, e)
+    End Sub
 
     Friend Const CASH_FLOW_FORMAT As String = "CASH_FLOW_FORMAT"
 

@@ -3,7 +3,10 @@
 ''' </summary>
 Partial Class frmNewMW
 
-    Friend AddRowToMW As Object() = New Object(99) {}
+    ''' <summary>Hands a scrip's row (a broadcast record) to the window's grid.</summary>
+    Friend Sub AddRowToMW(ByVal pstrMessage As String)
+        mainWindow.AddRowToMW(pstrMessage)
+    End Sub
 
     Friend Function checkForMaxScrips() As Boolean
         Return Nothing

@@ -5,7 +5,7 @@ Partial Class MultiLegOrderEntryControl
 
     Friend Const BOLT_USER_VALUE As String = "BOLT_USER_VALUE"
 
-    Friend WithEvents btnbrwsebtn As New GUI.cmpTextbox
+    Friend WithEvents btnbrwsebtn As New GUI.cmpCombobox
 
     Friend clstrNoEQD As Object
 
@@ -19,11 +19,11 @@ Partial Class MultiLegOrderEntryControl
 
     Friend WithEvents ExchangeControl As New GUI.cmpCombobox
 
-    Friend WithEvents ExpBtnCashBrowse As New GUI.cmpTextbox
+    Friend WithEvents ExpBtnCashBrowse As New GUI.cmpCombobox
 
     Friend WithEvents ExpBtnDerBrowse As New GUI.cmpTextbox
 
-    Friend WithEvents ExpCutControl As New GUI.cmpTextbox
+    Friend WithEvents ExpCutControl As New GUI.cmpCombobox
 
     Friend Const fColon As String = ":"
 
@@ -126,9 +126,9 @@ Partial Class MultiLegOrderEntryControl
 
     Friend WithEvents SymbolControl3 As New GUI.cmpTextbox
 
-    Friend WithEvents SymbolControl4 As New GUI.cmpTextbox
+    Friend WithEvents SymbolControl4 As New GUI.cmpCombobox
 
-    Friend WithEvents SymbolControl5 As New GUI.cmpTextbox
+    Friend WithEvents SymbolControl5 As New GUI.cmpCombobox
 
     Friend WithEvents SymbolControl6 As New GUI.cmpTextbox
 

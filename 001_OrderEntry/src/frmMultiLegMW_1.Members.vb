@@ -575,7 +575,7 @@ Partial Class frmMultiLegMW_1
 
     Friend objSourceMDI As Object
 
-    Friend ofdAddScripts As Object
+    Friend WithEvents ofdAddScripts As New OpenFileDialog
 
     Friend Sub OpenAutoOrderExcel()
     End Sub

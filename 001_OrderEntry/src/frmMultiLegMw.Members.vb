@@ -718,7 +718,7 @@ Partial Class frmMultiLegMW
     Friend Sub OpenDefaultBrowser(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
     End Sub
 
-    Friend OpenFileDialogImport As Object
+    Friend WithEvents OpenFileDialogImport As New OpenFileDialog
 
     Friend Sub OpenMWInExcelAPI(Optional ByVal p1 As Object = Nothing)
     End Sub

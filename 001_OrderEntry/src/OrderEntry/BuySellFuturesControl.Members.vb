@@ -868,6 +868,8 @@ Partial Class BuySellFuturesControl
         objDOrdEntry.OptionType = cmpContractSelector.OptionType
     End Sub
 
+    Friend WithEvents BackOffice As LoginBackOfficeIdControl.BackOffice
+
 End Class
 
 End Namespace

@@ -74,4 +74,12 @@ Friend NotInheritable Class RegionalStrings
         Return NameOf(Time_Elapsed)
     End Function
 
+    Public Function btnAdd_Click2() As String
+        Return NameOf(btnAdd_Click2)
+    End Function
+
+    Public Function btnAmend_Click2() As String
+        Return NameOf(btnAmend_Click2)
+    End Function
+
 End Class

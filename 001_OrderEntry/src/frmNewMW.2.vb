@@ -115,7 +115,7 @@ Partial Public Class frmNewMW
                     SetMaxBlankRowImageIndex()
                 Else
                     ' The second field of the first record carries the error text.
-                    CommonDialog.MyMessage.Show(objRecordHelper.getField(0, 1), gstrMyTitle, "Error while loading MarketWatch.", 1)
+                    CommonDialog.MyMessage.Show(objRecordHelper.getField(0, 1), gstrMyTitle, "Error while loading MarketWatch.", CommonDialog.CustomDialogIcons.Information)
 
                 End If
             Catch ex As Exception
@@ -314,7 +314,7 @@ Partial Public Class frmNewMW
 
                 ' Errors while parsing or applying colours are shown to the user. Errors while
                 ' opening or reading the file fall to the outer catch and are dropped.
-                CommonDialog.MyMessage.Show("Error Reading Color Defaults : " & ex.Message, gstrMyTitle, Me.Text, 5)
+                CommonDialog.MyMessage.Show("Error Reading Color Defaults : " & ex.Message, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Warning)
             End Try
 
         Catch ex As Exception
@@ -334,13 +334,13 @@ Partial Public Class frmNewMW
 
         If mblnIsTemporaryMarketWatch Then
             'Here We Can not Add Scrips in Manually Created By LIve Results MW (like 11 December MW)
-            CommonDialog.MyMessage.Show("You can not Manually Add Scrips to this MarketWatch.", gstrMyTitle, Me.Text, 1)
+            CommonDialog.MyMessage.Show("You can not Manually Add Scrips to this MarketWatch.", gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Information)
             Exit Sub
         End If
         ' A limit of 0 means no cap on the number of rows.
         If MAX_MARKET_WATCH_TOKENS_PER_MW <> 0 Then  ' To Restrict Maximum Number of Scrips Related to MAX_MARKET_WATCH_TOKENS_PER_MW
             If mainWindow.objMKtWatchVM.dataGrid.Items.Count >= MAX_MARKET_WATCH_TOKENS_PER_MW Then
-                CommonDialog.MyMessage.Show("Maximum Limit of Scrips Cant Be Greater Than  " & MAX_MARKET_WATCH_TOKENS_PER_MW, gstrMyTitle, Me.Text, 1)
+                CommonDialog.MyMessage.Show("Maximum Limit of Scrips Cant Be Greater Than  " & MAX_MARKET_WATCH_TOKENS_PER_MW, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Information)
                 Exit Sub
             End If
         End If
@@ -354,7 +354,7 @@ Partial Public Class frmNewMW
 
         Catch ex As Exception
             Me.Cursor = Cursors.Default
-            CommonDialog.MyMessage.Show(ex.Message, gstrMyTitle, Me.Text, 5)
+            CommonDialog.MyMessage.Show(ex.Message, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Warning)
         End Try
         ' The cursor is reset both in the catch and here, so it is restored on either path.
         Me.Cursor = Cursors.Default

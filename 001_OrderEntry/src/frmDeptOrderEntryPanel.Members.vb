@@ -33,8 +33,17 @@ Partial Class frmDeptOrderEntryPanel
 
     Friend WithEvents cntrlLoginBackOfficeId As New LoginBackOfficeIdControl.BackOffice
 
+    ''' <summary>The dealing desk's helpers that the debt panel calls: market ids and messages.</summary>
     Friend NotInheritable Class DearlingDeskTools
-        Public Const DearlingDeskTools As String = "DearlingDeskTools"
+        Friend NotInheritable Class DearlingDeskTools
+            Public Shared Function GetMarketId(ByVal pstrMarket As String) As String
+                Return Utilities.UtilitiesHelper.UtilityEMS.GetInstance.GetMarketId(pstrMarket)
+            End Function
+
+            Public Shared Sub Show(ByVal pobjOwner As IWin32Window, ByVal pstrText As String, ByVal pstrCaption As String, ByVal pstrTitle As String, ByVal penmIcon As MessageBoxIcon)
+                MessageBox.Show(pobjOwner, pstrText, pstrCaption, MessageBoxButtons.OK, penmIcon)
+            End Sub
+        End Class
     End Class
 
     Friend NotInheritable Class DebtSegment

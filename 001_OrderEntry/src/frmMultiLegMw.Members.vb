@@ -884,4 +884,10 @@ Partial Class frmMultiLegMW
         Public Const UserConfigurationFilePath As String = "UserConfigurationFilePath"
     End Class
 
+    ''' <summary>The selected row's scrip, as the current-cell handler reads it for the order windows.</summary>
+    Friend mstrExchange As String = String.Empty
+    Friend mstrInstrumentType As String = String.Empty
+    Friend mstrSeries As String = String.Empty
+    Friend mstrOptionType As String = String.Empty
+
 End Class

@@ -6,7 +6,7 @@ namespace Constants
     /// The class name spells "watch" in lowercase, unlike the file name. Code must refer to
     /// MarketwatchConstants.
     /// </summary>
-    public class MarketwatchConstants     
+    public partial class MarketwatchConstants
     {
         /// <summary>
         /// Layout codes 1 and 2. Their values must stay distinct from each other.

@@ -13,7 +13,12 @@ Partial Class frmMultiLegMW
 
     Friend AddRowToGrid As Object() = New Object(99) {}
 
-    Friend WithEvents AddScrip As New GUI.cmpTextbox
+    ''' <summary>The scrip add window that the market watches share.</summary>
+    Friend ReadOnly Property AddScrip As frmScripAddNew
+        Get
+            Return gfrmScripAddNew
+        End Get
+    End Property
 
     Friend Const APPLICATION_FORMULA_COL As String = "APPLICATION_FORMULA_COL"
 
@@ -461,7 +466,8 @@ Partial Class frmMultiLegMW
 
     Friend Const LIMIT1 As String = "LIMIT1"
 
-    Friend Shared listFrmMultiLeg As Object() = New Object(99) {}
+    ''' <summary>The open multi-leg market watches.</summary>
+    Friend Shared listFrmMultiLeg As New List(Of frmMultiLegMW)
 
     Friend Sub LoadBackOfficeSymbol(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
     End Sub

@@ -403,7 +403,7 @@ Partial Public Class frmLogin
                 If FormName.ContainsKey(Resources.ResourceManagerMyStrings.frmListNetPosition) Then
                     Dim objListNetPosition As frmListNetPosition = CType(FormName(Resources.ResourceManagerMyStrings.frmListNetPosition), frmListNetPosition)
                     If objListNetPosition IsNot Nothing Then
-                        objListNetPosition.ListNetPositions(True, True, True, Constants.EMPTY_STRING, Constants.EMPTY_STRING, Constants.EMPTY_STRING, Nothing, Constants.EMPTY_STRING)
+                        objListNetPosition.ListNetPosition(True, True, Constants.EMPTY_STRING, Constants.EMPTY_STRING, Constants.EMPTY_STRING, Nothing, Constants.EMPTY_STRING)
                     End If
                 End If
 

@@ -404,6 +404,10 @@ Partial Public Class frmMDI
     Private Sub mntDisConnect_Click()
         LogOut(LOG_OUT.AFTER_LOGIN_SHOW_LOGIN, String.Empty, True)
     End Sub
+    ''' <summary>The ribbon's log-out: back to the login, once the user agrees.</summary>
+    Private Sub LogOut()
+        LogOut(LOG_OUT.AFTER_LOGIN_SHOW_LOGIN, String.Empty, True)
+    End Sub
     Private Sub GUI001_10_02_2()
         WindowState = FormWindowState.Minimized
     End Sub

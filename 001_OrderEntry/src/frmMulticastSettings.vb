@@ -61,7 +61,7 @@ Public Class frmMulticastSettings
             strCommInterfaceIP = ""
             Dim filePath As String = String.Concat(Application.StartupPath, ConfigFile.ModuleMulticastSettingFilePath)
 
-            Dim configXMLDoc As New Configuration.ConfigXmlDocument
+            Dim configXMLDoc As New System.Configuration.ConfigXmlDocument
             configXMLDoc.Load(String.Concat(Application.StartupPath, ConfigFile.ModuleMulticastSettingFileName))
 
             Dim nodeList As XmlNodeList = configXMLDoc.SelectSingleNode(ConfigFile.Configurations).ChildNodes
@@ -354,7 +354,7 @@ Public Class frmMulticastSettings
 
                 Dim filePath As String = String.Concat(Application.StartupPath, ConfigFile.ModuleMulticastSettingFilePath)
 
-                Dim configXMLDoc As New Configuration.ConfigXmlDocument
+                Dim configXMLDoc As New System.Configuration.ConfigXmlDocument
                 ' The file is read again instead of reusing the copy from load, so nodes with
                 ' other keys keep what is on disk at save time.
                 configXMLDoc.Load(String.Concat(Application.StartupPath, ConfigFile.ModuleMulticastSettingFileName))

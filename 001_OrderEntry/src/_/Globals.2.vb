@@ -209,7 +209,7 @@ Partial Friend Module Globals
     Public gconTransaction As SqlConnection
     Public gconTransactionSummary As SqlConnection
     Public gconZALRORO As SqlConnection
-    Public gconMarketWatch As SqlConnection
+    Public gconMarketWatch As Finisar.SQLite.SQLiteConnection
     Public gconOrders As SqlConnection
     Public gconTrades As SqlConnection
     Public gconPositions As SqlConnection
@@ -371,7 +371,7 @@ Partial Friend Module Globals
     ''' The market watch of the given id opens as a window of the main window.
     ''' </summary>
     Public Sub OpenMarketWatchWindow(ByVal pintMarketWatchId As Integer, ByVal pstrName As String)
-        OpenMarketWatch(pintMarketWatchId, pstrName)
+        modMDI.OpenMarketWatch(pintMarketWatchId, pstrName)
     End Sub
 
     ''' <summary>
@@ -392,7 +392,7 @@ Partial Friend Module Globals
     ''' <summary>
     ''' The multi-leg market watch asks for its tokens' feed through the main program's broadcast.
     ''' </summary>
-    Public Sub OnSendOpenCloseMessageToServer(ByVal pstrMessage As String)
+    Public Sub OnSendOpenCloseMessageToServer(ByRef pstrMessage As String)
         If gblnBroadcastOverHTTP Then
             SendMSGOverHTTP(pstrMessage)
         Else

@@ -804,6 +804,12 @@ Partial Public Class frmMDI
     Private lblClientsDownload As New Label() With {.Visible = False}
     Private pbMasterDownload As Control = New ProgressBar() With {.Visible = False, .Style = ProgressBarStyle.Marquee}
     Private lblMasterDownload As New Label() With {.Visible = False}
+    ''' <summary>The main window's data area, above which the order panels place themselves.</summary>
+    Friend ReadOnly Property tlpAM As TableLayoutPanel
+        Get
+            Return PnlDataMain
+        End Get
+    End Property
     ''' <summary>The ribbon menu under the names the load and the menu set-up use.</summary>
     Private ReadOnly Property mainRibbon As WPFMyMenuUserControl.UserControl1
         Get

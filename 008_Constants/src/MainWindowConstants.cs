@@ -41,6 +41,39 @@ namespace Constants
     {
         public const String DEFAULTTEXT = "";
         public const String CDS_DEFAULT_VOLUME = "1";
+        public const String NOTAPPLICABLE = "NA";
+        // The real-time data application beside the program: its exe, process name and config
+        // file, whose global data settings node holds the server addresses as key/value pairs.
+        public const String EXEREALTIMEAPP = "\\RealTime.exe";
+        public const String REALTIMEPROCESS = "RealTime";
+        public const String REALTIMECONFIGPATH = "\\";
+        public const String XMLCONFIG = "\\RealTime.exe.config";
+        public const String GLOBALDATASETTINGSNODE = "configuration/appSettings";
+        public const String KEY = "key";
+        public const String VALUE = "value";
+        public const String BRPRIMARYIP = "BRPrimaryIP";
+        public const String NJPRIMARYIP = "NJPrimaryIP";
+        public const String BRSECONDARYIP = "BRSecondaryIP";
+        public const String NJSECONDARYIP = "NJSecondaryIP";
+        public const String LANGCULTUREEN = "en-US";
+        public const String STAPONL = "STAPONL";
+        // Window titles that the font routine tells windows apart by.
+        public const String BUYSELL = "Buy/Sell";
+        public const String BLOOMBERG = "Bloomberg";
+        public const String SLIPPANEL = "Slip Panel";
+        public const String OFFALIAS = "Off Alias";
+        public const String BASS = "Bass";
+        public const String EMAILPREFERENCES = "Email Preferences";
+        public const String PERSONALINFORMATION = "Personal Information";
+        public const String APPLYMETALCARD = "Apply Metal Card";
+        public const String PSUSRECGOVTINDTXFORMS = "PSU Rec Govt Ind Tx Forms";
+        public const String EULADIALOG = "EULA";
+    }
+
+    /// <summary>The names of the chart windows' panels.</summary>
+    public class ChartingConstants
+    {
+        public const String ALARMPANEL = "AlarmPanel";
     }
 
     /// <summary>The servlets of the login window's side requests.</summary>

@@ -7,17 +7,17 @@ Imports HTTPRequestHelper
 Partial Public Class frmDeptOrderEntryPanel
     Inherits GUI.cmpForm
 
-    Friend WithEvents cmplblClientCode As GUI.cmpLabel
-    Friend WithEvents txtClientCode As TextBox
-    Friend WithEvents cmppnlClientCode As GUI.cmpPanel
-    Friend WithEvents txtShareHoldingQty As TextBox
-    Friend WithEvents cmplblShareHoldingQty As GUI.cmpLabel
-    Friend WithEvents cmppnlShareHoldingQty As GUI.cmpPanel
-    Friend WithEvents chkShortSell As GUI.cmpCheckbox
-    Friend WithEvents cmppnlShortSell As GUI.cmpPanel
-    Friend WithEvents cmppnlPrice As GUI.cmpPanel
-    Friend WithEvents cmpcmbMktType As GUI.cmpCombobox
-    Friend WithEvents cmplblMktType As GUI.cmpLabel
+    Friend WithEvents cmplblClientCode As New GUI.cmpLabel
+    Friend WithEvents txtClientCode As New TextBox
+    Friend WithEvents cmppnlClientCode As New GUI.cmpPanel
+    Friend WithEvents txtShareHoldingQty As New TextBox
+    Friend WithEvents cmplblShareHoldingQty As New GUI.cmpLabel
+    Friend WithEvents cmppnlShareHoldingQty As New GUI.cmpPanel
+    Friend WithEvents chkShortSell As New GUI.cmpCheckbox
+    Friend WithEvents cmppnlShortSell As New GUI.cmpPanel
+    Friend WithEvents cmppnlPrice As New GUI.cmpPanel
+    Friend WithEvents cmpcmbMktType As New GUI.cmpCombobox
+    Friend WithEvents cmplblMktType As New GUI.cmpLabel
 
 #Region "WinFrom Size And Location Specif Code"
 
@@ -216,7 +216,7 @@ Partial Public Class frmDeptOrderEntryPanel
     ''' <remarks></remarks>
     Private Sub frmOEPanel_Closing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Me.SuspendLayout()
-        RaiseEvent OrderSent(True)
+        RaiseEvent OrderSent(True, String.Empty)
         Me.Hide()
         ' Closing is cancelled and the form is only hidden, so the same instance and its state are
         ' reused. OrderSent(True) fires before the hide.

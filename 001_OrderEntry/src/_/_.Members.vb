@@ -179,5 +179,36 @@ Partial Friend Module 퀭
     End Sub
 #End Region
 
+    ''' <summary>
+    ''' The fields of a request packet that its constructor sets and no file declared.
+    ''' </summary>
+    Partial Public Class ep
+        Public Property 큞 As String
+        Public Property 큣 As String
+        Public Property 쿼 As String
+        Public Property 큵 As String
+        Public Property 큃 As String
+        Public Property 퀵 As String
+        Public Property 퀏 As String
+        Public Property 퀐 As String
+        Public Property 큺 As String
+        Public Property 큲 As String
+        Public Property 퀭 As String
+        Public Property 퀲 As String
+        Public Property 퀷 As String
+        Public Property 큨 As String
+        Public Property 큜 As String
+        Public Property 퀰 As String
+        Public Property 큊 As String
+        Public Property 큰 As String
+        Public Property 퀯 As String
+        Public Property 큸 As String
+
+        ''' <summary>The text that stands for an empty field: a string of the table.</summary>
+        Private Shared Function 퀙() As String
+            Return a.fn.퀙()
+        End Function
+    End Class
+
 End Module
 End Namespace

@@ -463,11 +463,16 @@ Partial Public Class frmMDI
     End Property
     Private frmOBRMS As frmUserMarginDetail
     Private gblnEnableOB_AlertModule As Boolean
-    Private ScriptHost As Object
-    Private ScriptHostMode As Object
-    Private IsMessageThreadStopped As Boolean
-    Private MessageThread As Threading.Thread
-    Private MessageQueue As Object
+    ''' <summary>The script host and message pump of ProcessMessageQueue, which it reaches through the class.</summary>
+    Private Shared ScriptHost As Object
+    Private Shared ScriptHostMode As Object
+    Private Shared IsMessageThreadStopped As Boolean
+    Private Shared MessageThread As Threading.Thread
+    Private Shared MessageQueue As Object
+    ''' <summary>A queued message is handled as one that arrived from the broadcast socket.</summary>
+    Private Shared Sub ProcessIncomingMessage(ByVal pstrMessage As String)
+        gfrmMDIMain.BroadcastMessageReceived(gfrmMDIMain, New SocketConnection.MessageArrivedEventArgs(pstrMessage))
+    End Sub
     Private ExWm_Seperator As Object
     Private gobjConsolidatedMBP As Object
     Private gobjMWIndicesAlerts As Object

@@ -8,8 +8,8 @@ Partial Module 퀭
         ' 퀔퀳 is set only after both values are read and converted. A stored value that CBool
         ' cannot parse throws after 퀔큥 may already have been updated, and the error is logged.
         Try
-            퀔큥 = CBool(Utilities.UserSettingsSQL.GetValueFromKey(퀚퀦, Utilities.UserSettingsSQL.FitToColumn, CStr(False)))
-            퀔큔 = CBool(Utilities.UserSettingsSQL.GetValueFromKey(퀚퀦, Utilities.UserSettingsSQL.FitToHeaderData, CStr(False)))
+            퀔큥 = CBool(Global.UserSettingsSQL.GetValueFromKey(퀚퀦, Global.UserSettingsSQL.FitToColumn, CStr(False)))
+            퀔큔 = CBool(Global.UserSettingsSQL.GetValueFromKey(퀚퀦, Global.UserSettingsSQL.FitToHeaderData, CStr(False)))
             퀔퀳 = True
         Catch ex As Exception
             Infrastructure.Logger.WriteLog(fn.퀽큭() & ex.Message)
@@ -21,8 +21,8 @@ Partial Module 퀭
     ''' </summary>
     Public Sub 큂()
         Try
-            퀔쿽 = CBool(Utilities.UserSettings.GetValueFromKey(퀎큸, Utilities.UserSettings.FitToColumnAll, CStr(False)))
-            퀔크 = CBool(Utilities.UserSettings.GetValueFromKey(퀎큸, Utilities.UserSettings.FitToHeaderDataAll, CStr(False)))
+            퀔쿽 = CBool(Global.UserSettings.GetValueFromKey(퀎큸, Global.UserSettings.FitToColumnAll, CStr(False)))
+            퀔크 = CBool(Global.UserSettings.GetValueFromKey(퀎큸, Global.UserSettings.FitToHeaderDataAll, CStr(False)))
             퀔쿻 = True
         Catch ex As Exception
             Infrastructure.Logger.WriteLog(fn.큈큕() & ex.Message)
@@ -30,8 +30,8 @@ Partial Module 퀭
     End Sub
     Public Sub 퀧()
         Try
-            퀔쿽 = CBool(Utilities.UserSettingsSQL.GetValueFromKey(퀚퀦, Utilities.UserSettingsSQL.FitToColumnAll, CStr(False)))
-            퀔크 = CBool(Utilities.UserSettingsSQL.GetValueFromKey(퀚퀦, Utilities.UserSettingsSQL.FitToHeaderDataAll, CStr(False)))
+            퀔쿽 = CBool(Global.UserSettingsSQL.GetValueFromKey(퀚퀦, Global.UserSettingsSQL.FitToColumnAll, CStr(False)))
+            퀔크 = CBool(Global.UserSettingsSQL.GetValueFromKey(퀚퀦, Global.UserSettingsSQL.FitToHeaderDataAll, CStr(False)))
             퀔쿻 = True
         Catch ex As Exception
             Infrastructure.Logger.WriteLog(fn.큈퀫() & ex.Message)

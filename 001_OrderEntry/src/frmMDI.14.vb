@@ -175,6 +175,7 @@ Partial Public Class frmMDI
 
     Public Sub BroadcastMessageReceived(ByVal sender As Object, ByVal pobjMessageArrivedEventArgs As SocketConnection.MessageArrivedEventArgs)
         Dim lobjRecordHelper As RecordSplitter.RecordHelper
+        큕.Globals.BroadcastMessageCount += 1
 
         Try
 
@@ -406,6 +407,7 @@ Partial Public Class frmMDI
     End Sub
 
     Public Sub InteractiveMessageReceived(ByVal sender As Object, ByVal pobjMessageArrivedEventArgs As SocketConnection.MessageArrivedEventArgs)
+        큕.Globals.InteractiveMessageCount += 1
         Try
             ' A message identical to the previous one is skipped when it has a code. A message
             ' with an empty code always passes this check.

@@ -486,6 +486,10 @@ Partial Public Class frmMDI
     ''' <summary>
     ''' A useful link of the ribbon opens its address in the system's browser.
     ''' </summary>
+    ''' <summary>The provider's web site (the About window's link) opens in the system's browser.</summary>
+    Public Sub OpenWebSite()
+        DoUsefullMenuClicks(GUI.Constants.WEB_SITE_LINK_NAME, GUI.Constants.WEB_SITE)
+    End Sub
     Private Sub DoUsefullMenuClicks(ByVal lstrLinkName As String, ByVal lstrUrlToOpen As String)
         Try
             Process.Start(lstrUrlToOpen)

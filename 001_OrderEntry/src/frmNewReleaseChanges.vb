@@ -20,7 +20,7 @@ Public Class frmNewReleaseChanges
         BRCFields = brcKey.Split(CType(StringLiterals.VERTICAL_SEPARATOR, Char))
 
         ' A first field equal to ZERO means the server sent no release changes.
-        If BRCFields(0) = Constants.ZERO Then
+        If BRCFields(0) = Constants.NumericConstants.ZERO Then
             ListBox1.Items.Add("No Release Changes")
         Else
 

@@ -9,6 +9,7 @@ Imports System.Web
 Imports System.Reflection
 Imports GettingDataForStocksAndIndicesList
 Imports Constants
+Imports Constants.General
 Imports Portfolio
 Imports Infrastructure
 

@@ -21,6 +21,7 @@ namespace Constants
     {
         public const String SCRIPCODEDELIMSTR = "^";
         public const String DELIMETER_HASH = "#";
+        public const String PIPE_CHAR = "|";
     }
 
     /// <summary>Folders below the program's folder.</summary>

@@ -66,8 +66,14 @@ End Class
 ''' <summary>The NCDEX exercise and delivery requests of a contract.</summary>
 Public Class frmExerciseNCDEX
     Inherits ServerListForm
+    ''' <summary>The action (exercise or delivery) and the contract's token the list is asked for.</summary>
+    Public Status As String
+    Public Token As Double
     Public Sub New()
         MyBase.New(Constants.OrderConstants.URL_LIST_EXERCISE, "Exercise")
+    End Sub
+    Public Overrides Sub OpenReport(Optional ByVal pstrNames As String() = Nothing, Optional ByVal pstrValues As String() = Nothing)
+        MyBase.OpenReport(New String() {"Status", "Token"}, New String() {Status, CStr(Token)})
     End Sub
 End Class
 

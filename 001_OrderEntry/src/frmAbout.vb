@@ -15,7 +15,7 @@ Public Class frmAbout
 
     Private Sub frmAbout_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
-        Me.MyText = "About Us" + globals.ApplicationTitle
+        Me.MyText = "About Us" + 큕.Globals.ApplicationTitle
 
         Me.lblMyLink.Text = GUI.Constants.WEB_SITE_LINK_NAME
 
@@ -38,7 +38,7 @@ Public Class frmAbout
 
         Try
             ' Font errors are ignored and the form keeps its designer fonts.
-            globals.ApplyFontSize(Me, 8.25D)
+            큕.Globals.ApplyFontSize(Me, 8.25D)
         Catch ex As Exception
 
         End Try
@@ -77,7 +77,7 @@ Public Class frmAbout
 
     Private Sub btnCertificateDetails_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCertificateDetails.Click
         Try
-            Dim f As frmCertificateForm = CType(globals.GetOpenForm(GetType(frmCertificateForm)), frmCertificateForm)
+            Dim f As frmCertificateForm = CType(큕.Globals.GetOpenForm(GetType(frmCertificateForm)), frmCertificateForm)
             If f Is Nothing Then
                 Dim g As New frmCertificateForm
                 g.MdiParent = Me.MdiParent
@@ -99,12 +99,12 @@ Public Class frmAbout
             ' Does nothing unless HTTP send/receive logging is already on, for example after the
             ' force-logging label was clicked.
             If HTTPRequestHelper.HTTPHelper.LogHttpSendReceive Then
-                Dim f As frmRequestResponseLog = CType(globals.GetOpenForm(GetType(frmRequestResponseLog)), frmRequestResponseLog)
+                Dim f As frmRequestResponseLog = CType(큕.Globals.GetOpenForm(GetType(frmRequestResponseLog)), frmRequestResponseLog)
                 If f Is Nothing Then
                     Dim g As New frmRequestResponseLog
 
-                    If globals.IsMdiApplication Then
-                        g.MdiParent = globals.MdiMainForm
+                    If 큕.Globals.IsMdiApplication Then
+                        g.MdiParent = 큕.Globals.MdiMainForm
                     End If
 
                     g.Show()
@@ -143,20 +143,20 @@ Public Class frmAbout
     End Sub
 
     Private Sub lblBroadcastLogOn_Click(sender As Object, e As EventArgs) Handles lblBroadcastLogOn.Click
-        globals.LogBroadcastMarketDepth = True
+        큕.Globals.LogBroadcastMarketDepth = True
         SocketConnection.SocketMessagesCollection.LogSocketMessages = True
     End Sub
 
     Private Sub lblInteractiveLoggingOn_Click(sender As Object, e As EventArgs) Handles lblInteractiveLoggingOn.Click
-        globals.LogInteractiveServices = True
+        큕.Globals.LogInteractiveServices = True
     End Sub
 
     Private Sub CmpLabel4_Click(sender As Object, e As EventArgs) Handles CmpLabel4.Click
         Infrastructure.Logger.WriteLog(fn.SubscribeQueueCountPrefix() + SubscribeList.SubscribeScripMemory.SubscribeScripQueue.Count.ToString)
 
-        Infrastructure.Logger.WriteLog(fn.BroadcastCountPrefix() + globals.BroadcastMessageCount.ToString)
-        Infrastructure.Logger.WriteLog(fn.InteractiveCountPrefix() + globals.InteractiveMessageCount.ToString)
+        Infrastructure.Logger.WriteLog(fn.BroadcastCountPrefix() + 큕.Globals.BroadcastMessageCount.ToString)
+        Infrastructure.Logger.WriteLog(fn.InteractiveCountPrefix() + 큕.Globals.InteractiveMessageCount.ToString)
 
-        Infrastructure.Logger.WriteLog(fn.MarketWatchCounterPrefix() + globals.MarketWatchHost.mainWindow.objMKtWatchVM.counter.ToString)
+        Infrastructure.Logger.WriteLog(fn.MarketWatchCounterPrefix() + 큕.Globals.MarketWatchHost.mainWindow.objMKtWatchVM.counter.ToString)
     End Sub
 End Class

@@ -4,7 +4,7 @@
 ''' </summary>
 Partial Class frmLockTerminal
 
-    Private Shared ReadOnly ApplicationFontName As String = GUI.GUIFonts.FONTNAME
+    Private Shared ReadOnly ApplicationFontName As New Font(GUI.GUIFonts.FONTNAME, 8.25F)
 
     Private NotInheritable Class ApplicationData
 

@@ -9,6 +9,13 @@ Imports Infrastructure
 ''' </summary>
 Partial Public Class frmLogin
 
+    ''' <summary>Whether this login succeeded (the lock window's re-login reads it).</summary>
+    Public ReadOnly Property LoginDone As Boolean
+        Get
+            Return 큕.Globals.gobjLoginDetails IsNot Nothing AndAlso 큕.Globals.gobjLoginDetails.LoginDone
+        End Get
+    End Property
+
 #Region "Controls under the names the code uses"
     ''' <summary>The user id box and the remember-me choice of the login page.</summary>
     Private ReadOnly Property txtUserID As cmpTextbox

@@ -90,8 +90,8 @@ Partial Public Class frmMDI
     Private Const APP_NSE_EQT As String = "NSE"
     Private Const MULTI_LEG_FORM As String = "frmMultiLegMW"
     Private Const NIMBLE As String = "Nimble"
-    Private ReadOnly NSE_INSTRUMENT_TYPES As String() = {"FUTIDX", "FUTSTK", "OPTIDX", "OPTSTK", "FUTCUR", "OPTCUR"}
-    Private ReadOnly NCDEX_INSTRUMENT_TYPES As String() = {"FUTCOM", "OPTFUT"}
+    Private Shared ReadOnly NSE_INSTRUMENT_TYPES As String() = {"FUTIDX", "FUTSTK", "OPTIDX", "OPTSTK", "FUTCUR", "OPTCUR"}
+    Private Shared ReadOnly NCDEX_INSTRUMENT_TYPES As String() = {"FUTCOM", "OPTFUT"}
     Private Const MESSAGE_ALTERNATE_SECURITIES_TEXT As String = "ALTERNATE SECURITIES"
     Private Const BROADCAST_SHORT_STATUS_TXTQUOTESERVICE As String = "OPENINDEX|"
     Private Const BROADCAST_SHORT_STATUS_TXTQUOTESERVICESTOP As String = "CLOSEINDEX|"
@@ -254,7 +254,12 @@ Partial Public Class frmMDI
             Return pnlIndexInfo
         End Get
     End Property
-    Private ReadOnly Property GetIndicesPanel As Panel
+    Friend ReadOnly Property GetIndicesPanel As Panel
+        Get
+            Return pnlIndices
+        End Get
+    End Property
+    Friend ReadOnly Property pnlIndicesContainer As Panel
         Get
             Return pnlIndices
         End Get
@@ -556,8 +561,8 @@ Partial Public Class frmMDI
     Private gblnShowMBPWindow As Boolean
     Private gobjOrderTickerPriceThread As Object
     Private gblnOpenReportsInTabs As Boolean
-    Private SpotRateURL As Object
-    Private ChromeExecName As Object
+    Private Shared SpotRateURL As Object
+    Private Shared ChromeExecName As Object
     Private intSgt As Integer
     Private ExerciseInvalid As Object
     Private strAppName As String
@@ -567,8 +572,8 @@ Partial Public Class frmMDI
     Private ConstSelectCommand As Object
     Private constNoDatabaseError As Object
     Private constMessageError As Object
-    Private ConstInsertCommand As Object
-    Private ConstValuesCommand As Object
+    Private Const ConstInsertCommand As String = "INSERT INTO "
+    Private Const ConstValuesCommand As String = ") VALUES ("
     Private DBFileSIZETABLE As Object
     Private ConstCreateCommand As Object
     Private ConstInitialCommand As Object
@@ -582,7 +587,12 @@ Partial Public Class frmMDI
     Private constNoLatestVersionAvailWantToUpgrade As Object
     Private constNoLatestVersionAvailToUpgrade As Object
     Private constMessageInformation As Object
-    Private gstrCurrSvrDetails As String
+    ''' <summary>The server and proxy of this session, which the upgrade passes to the updater.</summary>
+    Private ReadOnly Property gstrCurrSvrDetails As Utilities.UtilitiesHelper.UtilityConnParameters
+        Get
+            Return gobjUtilityConnParameters
+        End Get
+    End Property
     Private constSecureHTTPS As Object
     Private constHTTP As Object
     Private gstrUserID As String
@@ -838,6 +848,17 @@ Partial Public Class frmMDI
     Private speechEngine As System.Speech.Synthesis.SpeechSynthesizer
     Private messageTicker As Object
     Private stsMain As Object
+    ''' <summary>The strip the trade ticker runs on and the status bar, of which one is shown.</summary>
+    Friend ReadOnly Property sbarTradeTicker As Object
+        Get
+            Return stsMain
+        End Get
+    End Property
+    Friend ReadOnly Property sbarStatus As StatusStrip
+        Get
+            Return statusStrip1
+        End Get
+    End Property
     Private exchangeReportNameTextWidth As Object
     Private exchangeReportNameTextHeight As Object
     Private isMainFormLoaded As Object

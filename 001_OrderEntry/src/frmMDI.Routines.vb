@@ -450,6 +450,14 @@ Partial Public Class frmMDI
     Private Sub ShowBottomBar()
         If pnlScrollMessage IsNot Nothing Then pnlScrollMessage.Visible = True
     End Sub
+    ''' <summary>
+    ''' The docking manager of the main window, whose inner control is the main panel with the
+    ''' messages tab; the theme colours it.
+    ''' </summary>
+    Private Sub ShowDockableMsgPnl()
+        dckManagerMDI = New Crownwood.Magic.Docking.DockingManager(Me, Crownwood.Magic.Common.VisualStyle.IDE)
+        dckManagerMDI.InnerControl = pnlMain
+    End Sub
     Private Sub ArrangeControls()
         If pnlMain IsNot Nothing Then pnlMain.Dock = DockStyle.Fill
     End Sub

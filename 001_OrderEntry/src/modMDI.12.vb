@@ -280,13 +280,13 @@ Partial Module modMDI
             gblnBeepOnOrder = CBool(UserSettings.GetValueFromKey(gobjSQLLiteUserScreenFieldsCon, UserSettings.BeepOnOrder, CStr(False)))
             gblnBeepOnTrigger = CBool(UserSettings.GetValueFromKey(gobjSQLLiteUserScreenFieldsCon, UserSettings.BeepOnTrigger, CStr(False)))
 
-            MarkertWatch.frmMarketByPrice.ShowConciseMBP = CBool(UserSettings.GetValueFromKey(gobjSQLLiteUserScreenFieldsCon, UserSettings.MBPConcise, CStr(False)))
+            frmMarketByPrice.ShowConciseMBP = CBool(UserSettings.GetValueFromKey(gobjSQLLiteUserScreenFieldsCon, UserSettings.MBPConcise, CStr(False)))
             '' ECO Start Market Depth
-            MarkertWatch.frmMarketByPrice.HideGridLines = CBool(UserSettings.GetValueFromKey(gobjSQLLiteUserScreenFieldsCon, UserSettings.MBPHideGridLines, CStr(False)))
+            frmMarketByPrice.HideGridLines = CBool(UserSettings.GetValueFromKey(gobjSQLLiteUserScreenFieldsCon, UserSettings.MBPHideGridLines, CStr(False)))
             ' The same MBPHideGridLines key feeds all three depth windows, so they always agree on
             ' grid lines.
-            MarkertWatch.frmAuctionMBP.HideGridLines = CBool(UserSettings.GetValueFromKey(gobjSQLLiteUserScreenFieldsCon, UserSettings.MBPHideGridLines, CStr(False)))
-            MarkertWatch.frmBSEEGRAuctionMBP.HideGridLines = CBool(UserSettings.GetValueFromKey(gobjSQLLiteUserScreenFieldsCon, UserSettings.MBPHideGridLines, CStr(False)))
+            frmAuctionMBP.HideGridLines = CBool(UserSettings.GetValueFromKey(gobjSQLLiteUserScreenFieldsCon, UserSettings.MBPHideGridLines, CStr(False)))
+            frmBSEEGRAuctionMBP.HideGridLines = CBool(UserSettings.GetValueFromKey(gobjSQLLiteUserScreenFieldsCon, UserSettings.MBPHideGridLines, CStr(False)))
             '' Ticker
 
             TradeTickerSettings.ShowTradeTicker = CBool(UserSettings.GetValueFromKey(gobjSQLLiteUserScreenFieldsCon, UserSettings.ShowTradeTicker, CStr(False)))

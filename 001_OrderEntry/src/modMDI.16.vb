@@ -42,7 +42,7 @@ Partial Module modMDI
         End If
     End Sub
 
-    Private Sub UpdateAlert(ByVal pobjUserAlertHitNotification As UserAlertHitNotification)
+    Friend Sub UpdateAlert(ByVal pobjUserAlertHitNotification As UserAlertHitNotification)
         ' Updates can run on several pool threads at once, so writes on the shared connection are
         ' serialised here. Failures are logged and not rethrown, so EndInvoke in the callback does
         ' not see them.
@@ -55,7 +55,7 @@ Partial Module modMDI
                     sbQuery.Append(pobjUserAlertHitNotification.NoOfTimesHit)
                     sbQuery.Append(",")
                     sbQuery.Append(" UADLASTHITTIME = ")
-                    sbQuery.Append(LocalDbUtility.GetSQLDateValue(CStr(pobjUserAlertHitNotification.LastHitAt)))
+                    sbQuery.Append(Utilities.LocalDbUtility.GetSQLDateValue(CStr(pobjUserAlertHitNotification.LastHitAt)))
                     sbQuery.Append(",")
                     sbQuery.Append(" UADLASTUPDATEDBY = ")
                     sbQuery.Append(gobjUtilityLoginDetails.UserId)
@@ -63,7 +63,7 @@ Partial Module modMDI
                     sbQuery.Append(" UADLASTUPDATEDAT = ")
                     ' The update time is written as day-first text before conversion, whatever the
                     ' culture.
-                    sbQuery.Append(LocalDbUtility.GetSQLDateValue(DateTime.Now.ToString("dd/MM/yyyy HH:mm:ss")))
+                    sbQuery.Append(Utilities.LocalDbUtility.GetSQLDateValue(DateTime.Now.ToString("dd/MM/yyyy HH:mm:ss")))
                     sbQuery.Append(" Where UADUAID = ")
                     sbQuery.Append(pobjUserAlertHitNotification.AlertID)
                     sbQuery.Append(" AND ")
@@ -123,11 +123,11 @@ Partial Module modMDI
     ''' <summary>
     ''' Deletion goes by alert id only; the price type is not used.
     ''' </summary>
-    Private Sub OnDeleteAlert(ByVal pstrAlertId As String, ByVal pstrPriceType As String)
+    Friend Sub OnDeleteAlert(ByVal pstrAlertId As String, ByVal pstrPriceType As String)
         frmListUserAlerts.DeleteAlert(pstrAlertId)
     End Sub
 
-    Private Sub OpenAlertDetails(ByVal pstrAlertId As String, ByVal pstrPriceType As String)
+    Friend Sub OpenAlertDetails(ByVal pstrAlertId As String, ByVal pstrPriceType As String)
         Dim objUserAlerts As New frmUserAlerts
         objUserAlerts.UserAlertId = pstrAlertId
         ' The owner is set only when running as an MDI child.
@@ -135,7 +135,7 @@ Partial Module modMDI
         objUserAlerts.Show()
     End Sub
 
-    Private Sub SelectScripInMW(ByVal pstrScriptKey As String, ByVal pblnSelectRow As Boolean)
+    Friend Sub SelectScripInMW(ByVal pstrScriptKey As String, ByVal pblnSelectRow As Boolean)
         ' Nothing happens when there is no visible active market watch or the key is blank.
         If gfrmActiveMarketWatch IsNot Nothing AndAlso gfrmActiveMarketWatch.Visible AndAlso Not String.IsNullOrWhiteSpace(pstrScriptKey) Then
             gfrmActiveMarketWatch.SelectScrip(pstrScriptKey, pblnSelectRow)

@@ -71,6 +71,12 @@ namespace Constants
         public const String EULADIALOG = "EULA";
     }
 
+    /// <summary>The titles of windows.</summary>
+    public class TitleStrings
+    {
+        public const String EXCHANGERRORMESSAGES = "Exchange Error Messages";
+    }
+
     /// <summary>The names of the chart windows' panels.</summary>
     public class ChartingConstants
     {

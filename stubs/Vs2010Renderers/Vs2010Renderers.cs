@@ -93,5 +93,14 @@ namespace Vs2010Renderers.Controls
         {
             Renderer = new Vs2010ToolStripRenderer();
         }
+
+        /// <summary>When set, the strip takes its parent's back colour.</summary>
+        public bool AutoParentBackColor { get; set; }
+
+        protected override void OnParentChanged(System.EventArgs e)
+        {
+            base.OnParentChanged(e);
+            if (AutoParentBackColor && Parent != null) BackColor = Parent.BackColor;
+        }
     }
 }

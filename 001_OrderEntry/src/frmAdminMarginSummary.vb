@@ -1,3 +1,4 @@
+Imports Constants.General
 Imports GUI
 Imports InheritedList
 Imports Utilities.UtilitiesHelper

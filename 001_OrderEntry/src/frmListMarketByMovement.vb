@@ -2,6 +2,7 @@ Imports System.IO
 Imports System.Runtime.InteropServices
 Imports Utilities
 Imports Constants
+Imports Constants.General
 Imports Search
 Imports RecordSplitter
 Imports Infrastructure

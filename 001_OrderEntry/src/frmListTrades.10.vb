@@ -1,5 +1,6 @@
 Option Explicit On
 
+Imports CommonDialog
 Imports System.Data.SqlClient
 Imports System.Runtime.InteropServices
 Imports GUI.GUI

@@ -1,6 +1,9 @@
 Imports System.Threading
 Imports GUI
 Imports Constants
+Imports Constants.General
+Imports Constants.SearchConstants
+Imports Constants.TradeBean
 Imports CommonDialog
 Imports ElreLio
 Imports Infrastructure
@@ -165,7 +168,7 @@ Partial Public Class frmListTrades
         ' Only index 0 of each array is filled; one field is matched.
         Dim Fields(3) As String
         Dim FieldsValues(3) As String
-        Fields(0) = f_Id 'field to be matched
+        Fields(0) = UserBean.f_Id 'field to be matched
         FieldsValues(0) = gobjUtilityLoginDetails.UserId
         response = GetDataFromServer(UserConstants.SERVLET_GET_USER_DETAILS, Fields, FieldsValues, False, Nothing, False, "")
 

@@ -600,7 +600,7 @@ Partial Public Class frmListTrades
         ' Runs only while filtering is on and refreshes the status text and totals on each change
         ' of visible items.
         ShowTotals(Nothing)
-        SetTotalBuySellQty(Nothing)
+        SetTotalBuySellQty()
     End Sub
 
     ''' <summary>

@@ -76,7 +76,7 @@ Partial Public Class frmListTrades
                 contractResponse = New RecordSplitter.RecordHelper(e)
                 lvItem = Nothing
 
-                sAtpPack = Constants.ZERO
+                sAtpPack = Constants.General.ZERO
 
                 Infrastructure.Logger.WriteLog(Constants.ReqResp.PxhPack & e.ToString)
 
@@ -96,7 +96,7 @@ Partial Public Class frmListTrades
 
                             ' Settlement type is derived only for equity trades. T1SettlementType
                             ' 0 gives ATP and 1 gives ATS; any other value, or a script that is
-                            ' not found, leaves Constants.ZERO.
+                            ' not found, leaves Constants.General.ZERO.
                             If market = Constants.General.MKT_EQUITY Then
                                 sec = gobjUtilityScript.GetScript(CInt(gobjUtilityEMS.GetExchangeId(exch)), CLng(Instrum), CInt(gobjUtilityEMS.GetMarketId(market)))
 
@@ -132,7 +132,7 @@ Partial Public Class frmListTrades
                                     lstOrders.SetMessage(contractResponse)
 
                                     RefreshTradesAsync()
-                                    거래목록_계산()
+                                    거래목록_계산(5, contractResponse)
 
                                     '------------------------InstantMargins----------------
 
@@ -163,7 +163,7 @@ Partial Public Class frmListTrades
 
                                     Infrastructure.Logger.WriteLog(Constants.ReqResp.ETP & contractResponse.GetActualData)
                                     RefreshTradesAsync()
-                                    거래목록_계산()
+                                    거래목록_계산(5, contractResponse)
 
                                 End If
 
@@ -188,12 +188,12 @@ Partial Public Class frmListTrades
                                     '------------------------ InstantMargins--------------------------------------------
                                     lstOrders.SetMessage(contractResponse)
                                     RefreshTradesAsync()
-                                    거래목록_계산()
+                                    거래목록_계산(5, contractResponse)
                                 Else
                                     lstOrders.SetMessage(contractResponse)
 
                                     RefreshTradesAsync()
-                                    거래목록_계산()
+                                    거래목록_계산(5, contractResponse)
                                 End If
 
                                 SetPendingTradeResponse(Nothing)
@@ -369,10 +369,10 @@ Partial Public Class frmListTrades
     ''' </summary>
     Public Function AdjustAvgPrcDecimal() As Boolean
         Dim trade As Object
-        Dim stockTradePrice As String = Constants.ZERO
-        Dim stockTradeQuantity As String = Constants.ZERO
+        Dim stockTradePrice As String = Constants.General.ZERO
+        Dim stockTradeQuantity As String = Constants.General.ZERO
         Dim avgPrcChgFlgForStock As String = Constants.TRADE_RESP_PROGRESSIVE
-        Dim vtransDelimitter As String = Constants.ZERO
+        Dim vtransDelimitter As String = Constants.General.ZERO
         Dim columnIndexTRADEPRICE As Short = -999
         Dim decimalCount As Integer = 2
 
@@ -408,7 +408,7 @@ Partial Public Class frmListTrades
                 End If
 
                 If Not colQuantity = -999 Then
-                    Dim checkQuantityValue As String = Constants.NO
+                    Dim checkQuantityValue As String = Constants.General.NO
                     checkQuantityValue = .GetValueOfObjectAt(trade, colQuantity).Trim
                     If IsNumeric(checkQuantityValue) Then
                         If gblnMiscFormat Then
@@ -491,11 +491,11 @@ Partial Public Class frmListTrades
     ''' <remarks></remarks>
     Private Function createImcomingString(ByVal contractResponse As RecordSplitter.RecordHelper) As String
         Dim tmp As New System.Text.StringBuilder
-        ' Header field 3 gives the filler count. A count of 3 yields Constants.ZERO followed by FS
+        ' Header field 3 gives the filler count. A count of 3 yields Constants.General.ZERO followed by FS
         ' three times, and 0 or less yields an empty string.
         Dim num_of_records As Integer = CInt(contractResponse.getField(0, 3))
         For idx As Integer = 0 To num_of_records - 1
-            tmp.Append(Constants.ZERO)
+            tmp.Append(Constants.General.ZERO)
             tmp.Append(Constants.ReqResp.FS)
         Next
         Return tmp.ToString
@@ -529,7 +529,7 @@ Partial Public Class frmListTrades
 
                 initMargin = getInitialMarginPrice(companyName, market, initMargin)
 
-                If String.IsNullOrEmpty(initMargin) OrElse initMargin = Constants.NO Then
+                If String.IsNullOrEmpty(initMargin) OrElse initMargin = Constants.General.NO Then
                     ' A missing or NO multiplier counts as 1.
                     initMargin = 1
                 End If
@@ -550,9 +550,9 @@ Partial Public Class frmListTrades
 
                 ' A side that is neither BUY nor SELL leaves fdIsSellNBuy at False, so the trade
                 ' is counted as a sell.
-                If recObj.getField(5, colBuySell).Trim.ToUpper = Constants.BUY Then
+                If recObj.getField(5, colBuySell).Trim.ToUpper = Constants.General.BUY Then
                     fdIsSellNBuy = True
-                ElseIf recObj.getField(5, colBuySell).Trim.ToUpper = Constants.SELL Then
+                ElseIf recObj.getField(5, colBuySell).Trim.ToUpper = Constants.General.SELL Then
                     fdIsSellNBuy = False
                 End If
 

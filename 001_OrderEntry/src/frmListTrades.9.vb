@@ -172,9 +172,9 @@ Partial Public Class frmListTrades
             ' type go into the ApplyFilter slots that other markets use for series, instrument,
             ' expiry, strike and option type.
             If pstrMarketId = Constants.General.MKT_REPO_VALUE Then
-                Me.ApplyFilter(pstrBackOfficeId, pstrExchangeId, pstrMarketId, pstrSegmentId, pstrToken, pstrSymbol, mLeftPnlCtrl.SelectedSecurityType, mLeftPnlCtrl.SelectedRepoType, mLeftPnlCtrl.SelectedMaturityDate, mLeftPnlCtrl.SelectedRepoTenure, mLeftPnlCtrl.SelectedSettlementType, pstrBuySellIndicator, pstrIntraDay, pstrGroup, pstrBookType, pstrAggregate, pstrStatus, CStr(mLeftPnlCtrl.SelectedRepoLongExpiryDate), Nothing, fn.q(), fn.q(), fn.q())
+                Me.LoadBook(pstrBackOfficeId, pstrExchangeId, pstrMarketId, pstrSegmentId, pstrToken, pstrSymbol, mLeftPnlCtrl.SelectedSecurityType, mLeftPnlCtrl.SelectedRepoType, mLeftPnlCtrl.SelectedMaturityDate, mLeftPnlCtrl.SelectedRepoTenure, mLeftPnlCtrl.SelectedSettlementType, pstrBuySellIndicator, pstrIntraDay, pstrGroup, pstrBookType, pstrAggregate, pstrStatus, CStr(mLeftPnlCtrl.SelectedRepoLongExpiryDate), Nothing, fn.q(), fn.q(), fn.q())
             Else
-                Me.ApplyFilter(pstrBackOfficeId, pstrExchangeId, pstrMarketId, pstrSegmentId, pstrToken, pstrSymbol, pstrSeries, pstrInstrumentType, mLeftPnlCtrl.SelectedDisplayExpiryDate, mLeftPnlCtrl.SelectedStrikePrice, mLeftPnlCtrl.SelectedOptionType, pstrBuySellIndicator, pstrIntraDay, pstrGroup, pstrBookType, pstrAggregate, pstrStatus, CStr(mLeftPnlCtrl.SelectedLongExpiryDate), Nothing, fn.q(), fn.q(), fn.q())
+                Me.LoadBook(pstrBackOfficeId, pstrExchangeId, pstrMarketId, pstrSegmentId, pstrToken, pstrSymbol, pstrSeries, pstrInstrumentType, mLeftPnlCtrl.SelectedDisplayExpiryDate, mLeftPnlCtrl.SelectedStrikePrice, mLeftPnlCtrl.SelectedOptionType, pstrBuySellIndicator, pstrIntraDay, pstrGroup, pstrBookType, pstrAggregate, pstrStatus, CStr(mLeftPnlCtrl.SelectedLongExpiryDate), Nothing, fn.q(), fn.q(), fn.q())
             End If
             ' Runs after ApplyFilter so that the search uses the new filter.
             FindTrade(False, False, fn.q(), fn.q(), fn.q(), fn.q(), fn.q(), Nothing)

@@ -151,9 +151,9 @@ Partial Public Class frmListTrades
 
     Private mstrInputParameters() As String
 
-    Friend Shared LocalStore As Finisar.SQLite.SQLiteConnection
+    Friend Shared LocalStore As System.Data.SqlClient.SqlConnection
 
-    Friend Shared LocalArchive As Finisar.SQLite.SQLiteConnection
+    Friend Shared LocalArchive As System.Data.SqlClient.SqlConnection
 
     Friend Const OrdCons24 As String = "OrdCons24"
 
@@ -379,7 +379,7 @@ Partial Public Class frmListTrades
         End Function
     End Class
 
-    Friend WithEvents chkAllSchema As New System.Windows.Forms.CheckBox
+    Friend WithEvents chkAllSchema As GUI.cmpCheckbox
 
     Friend Shared mblnSearchOnEnterPressed As Boolean
 
@@ -411,6 +411,47 @@ Partial Public Class frmListTrades
     ''' <summary>The form opens inside the main window.</summary>
     Private Sub InitializeFormSettings()
         If gfrmMDIMain IsNot Nothing AndAlso gfrmMDIMain.IsMdiContainer Then MdiParent = gfrmMDIMain
+    End Sub
+
+    ''' <summary>The open windows in order: the session's list.</summary>
+    Private Shared ReadOnly Property glstOpenForms As List(Of GUI.cmpForm)
+        Get
+            Return Settings.lstOpenForms
+        End Get
+    End Property
+
+    ''' <summary>The contract selector of the book is its search panel.</summary>
+    Private ReadOnly Property ContractSelector As SearchControl.SearchControl
+        Get
+            Return mLeftPnlCtrl
+        End Get
+    End Property
+
+    Private ReadOnly Property GetSearchCtrl As SearchControl.SearchControl
+        Get
+            Return mLeftPnlCtrl
+        End Get
+    End Property
+
+    ''' <summary>The list of trades, under the names that the modify and lock routines use.</summary>
+    Private ReadOnly Property TradeControl As InheritedVirtualListfast
+        Get
+            Return lstOrders
+        End Get
+    End Property
+
+    Private ReadOnly Property lstTradeList As InheritedVirtualListfast
+        Get
+            Return lstOrders
+        End Get
+    End Property
+
+    Private Delegate Sub RefreshTradesCallback()
+
+    ''' <summary>Shows the reply of a request for one trade order (or the whole reply) and its totals.</summary>
+    Private Sub RefreshTrades(ByVal pstrResult As String, ByVal pobjRecordHelper As RecordSplitter.RecordHelper)
+        DisplayResult(pstrResult, Nothing)
+        ShowTotals(Nothing)
     End Sub
 
 End Class

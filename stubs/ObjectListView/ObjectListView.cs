@@ -317,8 +317,28 @@ namespace FasTradeListview
         public OLVColumn LastSortColumn { get; private set; }
         public SortOrder LastSortOrder { get; private set; } = SortOrder.None;
 
-        /// <summary>Whether a filter is in effect.</summary>
-        public bool Filtered => dataSource.HasFilter;
+        private bool filteringOn;
+
+        /// <summary>Whether filtering is switched on (the books' Ctrl+F) or a filter is in effect;
+        /// switching it off drops every filter.</summary>
+        public bool Filtered
+        {
+            get { return filteringOn || dataSource.HasFilter; }
+            set
+            {
+                filteringOn = value;
+                if (!value && dataSource.HasFilter) ResetColumnFiltering();
+            }
+        }
+
+        /// <summary>The most rows that a filter pass handles at once, as the books set it.</summary>
+        public int setTimeOut { get; set; }
+
+        /// <summary>The window that takes the filter row's Tab key: the list itself.</summary>
+        public IntPtr handleForTab => Handle;
+
+        public bool UseHotItem { get; set; }
+        public bool UseTranslucentHotItem { get; set; }
 
         /// <summary>True while the shown rows are being rebuilt by a filter.</summary>
         public bool IsFiltering { get; private set; }

@@ -273,13 +273,13 @@ Public Class frmListMarketByMovement
     ''' </summary>
     Private Sub ClearControls(ByRef objControls As Control.ControlCollection)
         For Each cntlCurrentControl As Control In objControls
-            If cntlCurrentControl.GetType.ToString = Constants.TYPE_TEXT_BOX Then
+            If cntlCurrentControl.GetType.ToString = Constants.General.TYPE_TEXT_BOX Then
                 cntlCurrentControl.Text = ALL_TEXT
             End If
-            If cntlCurrentControl.GetType.ToString = Constants.TYPE_COMBO_BOX Then
+            If cntlCurrentControl.GetType.ToString = Constants.General.TYPE_COMBO_BOX Then
                 CType(cntlCurrentControl, ComboBox).SelectedIndex = -1
             End If
-            If cntlCurrentControl.GetType.ToString = Constants.TYPE_PANEL Then
+            If cntlCurrentControl.GetType.ToString = Constants.General.TYPE_PANEL Then
                 ClearControls(cntlCurrentControl.Controls)
             End If
         Next
@@ -304,7 +304,7 @@ Public Class frmListMarketByMovement
     ''' </summary>
     Public Sub ScriptSearch(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer)
         Try
-            OpenSearchForm(pintExchangeId, pintMarketId, mfrmSearch, Me, Me.ParentForm, SEARCH_EQUITY_DERIVATIVE, ALL_TEXT, ALL_TEXT, ALL_TEXT, ALL_TEXT, ALL_TEXT, True, True)
+            ShowScripSearchForm(pintExchangeId, pintMarketId, mfrmSearch, Me, Me.ParentForm, SEARCH_EQUITY_DERIVATIVE, ALL_TEXT, ALL_TEXT, ALL_TEXT, ALL_TEXT, ALL_TEXT, True, True)
         Catch ex As Exception
             Me.Cursor = Cursors.Default
             CommonDialog.MyMessage.Show(ex.Message, gconnConnection, Me.Text, CommonDialog.CustomDialogIcons.Information)

@@ -9,6 +9,27 @@ Namespace Constants
         Public Const TRADE_RESP_PROGRESSIVE As String = "TRADE_RESP_PROGRESSIVE"
         Public Const avgPRICE As String = "avgPRICE"
 
+        ''' <summary>The administrator's square-off and cancel requests: the ids joined, the failure status, the trade flags.</summary>
+        Public Const EXECUTED_QTY_SEPERATOR As String = General.FILE_COLUMN_DELIMITER
+        Public Const Fail As String = "1"
+        Public Const TradeIndicator_Y As String = "Y"
+        Public Const TradeIndicator_N As String = "N"
+        Public Const TRUEFLAG As String = "true"
+        Public Const FALSEFLAG As String = "false"
+        Public Const EQ_PREFIX_PERMSSN As String = "EQ_PREFIX_PERMSSN"
+        Public Const EQTY_PREFIX_PERMSSN As String = "EQTY_PREFIX_PERMSSN"
+        Public Const EQ_EQTY_PREFIX_PERMSSN As String = "EQ_EQTY_PREFIX_PERMSSN"
+
+        ''' <summary>The price and trade columns that the summaries read.</summary>
+        Public NotInheritable Class PriceFeed
+            Public Const last_trade_price As String = "last_trade_price"
+        End Class
+
+        Public NotInheritable Class Trade
+            Public Const LAST_TRADED_PRICE_LTP As String = "LAST_TRADED_PRICE_LTP"
+            Public Const LAST_TRADED_QTY_LTQ As String = "LAST_TRADED_QTY_LTQ"
+        End Class
+
         Public NotInheritable Class ReqResp
             ''' <summary>Separates the records of a reply.</summary>
             Public Const FS As String = General.DATA_SEPARATOR_NEXT_VALUE

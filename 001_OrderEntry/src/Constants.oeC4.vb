@@ -30,6 +30,25 @@ Namespace Constants
             Public Const LAST_TRADED_QTY_LTQ As String = "LAST_TRADED_QTY_LTQ"
         End Class
 
+        ''' <summary>The limits summary: the unset value and the text of an empty field.</summary>
+        Public Const ELEMENT_DOESNOT_EXISTS As String = "ELEMENT_DOESNOT_EXISTS"
+        Public Const NO_DATA As String = "NO_DATA"
+
+        ''' <summary>The limits summary's texts and its yes/no flags.</summary>
+        Public NotInheritable Class StringsTable
+            Public Const YES_DATA As String = "Y"
+            Public Const NO_DATA As String = "N"
+            Public Const ENTER_BACKOFFICEID As String = "ENTER_BACKOFFICEID"
+            Public Const SELECT_GRP_IND As String = "SELECT_GRP_IND"
+            Public Const SENDING_DETAILS As String = "SENDING_DETAILS"
+        End Class
+
+        ''' <summary>The turnover summary: the entry for all users, its texts, its screen.</summary>
+        Public Const SHOWALLID As String = "SHOWALLID"
+        Public Const MsgEmptyLoginIdBackOfficeId As String = "MsgEmptyLoginIdBackOfficeId"
+        Public Const SELECT_A_RECORD As String = "SELECT_A_RECORD"
+        Public Const SCREEN_ADMINISTRATION As String = "SCREEN_ADMINISTRATION"
+
         Public NotInheritable Class ReqResp
             ''' <summary>Separates the records of a reply.</summary>
             Public Const FS As String = General.DATA_SEPARATOR_NEXT_VALUE

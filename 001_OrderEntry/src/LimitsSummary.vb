@@ -144,11 +144,11 @@ Public Class frmLimitsSummary
         m_ArrInput(LimitsSummary.Exchange) = Constants.MarginPositionBean.f_ExId
         m_ArrInput(LimitsSummary.Segment) = Constants.MarginPositionBean.f_CnId
         m_ArrInput(LimitsSummary.Market) = Constants.MarginPositionBean.f_MarketId
-        m_ArrInput(LimitsSummary.Group) = Constants.U
-        m_ArrInput(LimitsSummary.Details) = Constants.C
-        m_ArrInput(LimitsSummary.ShowExchange) = Constants.R
-        m_ArrInput(LimitsSummary.ShowMarket) = Constants.T
-        m_ArrInput(LimitsSummary.ShowSegment) = Constants.B
+        m_ArrInput(LimitsSummary.Group) = U
+        m_ArrInput(LimitsSummary.Details) = C
+        m_ArrInput(LimitsSummary.ShowExchange) = R
+        m_ArrInput(LimitsSummary.ShowMarket) = T
+        m_ArrInput(LimitsSummary.ShowSegment) = B
 
         ctlBackOfficeId.LoginDetails = objLoginDetails
         ctlLimitsSummary.ScreenId = Constants.ScreenConstants.SCREEN_LIMIT_SUMMARY

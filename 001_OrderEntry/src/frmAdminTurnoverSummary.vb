@@ -250,14 +250,14 @@ Public Class frmAdminTurnoverSummary
       sParamValues(SummaryParameters.Segment) = util.GetSegmentId(Me.cboSegment)
 
       If (Me.chkGroup.Checked = True) Then
-        sParamValues(SummaryParameters.Group) = Constants.YES
+        sParamValues(SummaryParameters.Group) = Constants.General.YES
       Else
-        sParamValues(SummaryParameters.Group) = Constants.NO
+        sParamValues(SummaryParameters.Group) = Constants.General.NO
       End If
       sParamValues(SummaryParameters.Market) = util.GetMarketId(Me.cboMarket)      '' turnover summary will alwyas be processed at BRANCH,DIVISION or PARTY level. security wise is not an option
       ' The two slots after Market are always sent as ALL.
-      sParamValues(SummaryParameters.Market + 1) = Constants.ALL
-      sParamValues(SummaryParameters.Market + 2) = Constants.ALL
+      sParamValues(SummaryParameters.Market + 1) = Constants.General.ALL
+      sParamValues(SummaryParameters.Market + 2) = Constants.General.ALL
     Catch ex As Exception
       RecordError(ApplicationName, ScreenName, ex)
     End Try

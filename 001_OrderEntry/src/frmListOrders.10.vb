@@ -383,7 +383,7 @@ Partial Public Class frmListOrders
                     If arrStrFilterValue(7) IsNot Nothing AndAlso arrStrFilterValue(7).Trim.Length > 0 AndAlso Not String.IsNullOrWhiteSpace(objRepoContract.SettlementType) Then
                         ' Only the first character of the contract's settlement type is tested, as
                         ' a prefix of the filter. Any filter starting with that character passes.
-                        If Not (arrStrFilterValue(7).Trim.StartsWith(objRepoContract.SettlementType.ToCharArray(0))) Then
+                        If Not (arrStrFilterValue(7).Trim.StartsWith(objRepoContract.SettlementType.ToCharArray()(0))) Then
                             lblnExitLoop = True
                         End If
                     End If
@@ -408,7 +408,7 @@ Partial Public Class frmListOrders
                     If arrStrFilterValue(7) IsNot Nothing AndAlso arrStrFilterValue(7).Trim.Length > 0 AndAlso Not String.IsNullOrWhiteSpace(lobjScript.OptionType) Then
                         ' Option type gets the same first-character test, so a filter "CALL"
                         ' passes any option type beginning with "C".
-                        If Not (arrStrFilterValue(7).Trim.StartsWith(lobjScript.OptionType.ToCharArray(0))) Then
+                        If Not (arrStrFilterValue(7).Trim.StartsWith(lobjScript.OptionType.ToCharArray()(0))) Then
                             lblnExitLoop = True
                         End If
                     End If

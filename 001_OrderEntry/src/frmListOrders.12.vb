@@ -407,7 +407,7 @@ Partial Public Class frmListOrders
     End Sub
 
     Private Sub FormListOrder_RefreshComplete(pobjSender As Object, eventInfo As FasTradeListview.ItemsChangedEventArgs)
-        handleEscapeKey()
+        handleEscapeKey(pobjSender, eventInfo)
         If M_OBJUSERBEAN.UserType = UserBean.USER_TYPE_ADMINISTRATOR Then
             ResetVisibleOrderStats()
         Else

@@ -449,6 +449,7 @@ Partial Public Class frmListOrders
         Public Const FFVO As String = "FFVO"
         Public Const OrdTyp As String = "OrdTyp"
         Public Const OrderB As String = "OrderB"
+        Public Const OrderBók As String = "OrderBook: "
         Public Const TRADBK_ANTY_A As String = "TRADBK_ANTY_A"
         Public Const TRADBK_ANTY_C As String = "TRADBK_ANTY_C"
     End Class
@@ -539,6 +540,100 @@ Partial Public Class frmListOrders
             End Get
         End Property
     End Class
+#End Region
+
+#Region "Routines the partial files call under other names"
+    Private ReadOnly Property m_objListView As InheritedList.InheritedVirtualListfast
+        Get
+            Return vsvlistOrders
+        End Get
+    End Property
+    Private Const SPACE As String = " "
+    Private Delegate Sub SetDelegatedString(ByVal pstrData As String)
+    Private Delegate Sub FunctionCallDelegate(ByVal pblnEnable As Boolean)
+    Private Delegate Sub InvokeDelegate()
+    ''' <summary>Gives the window of the handle the focus.</summary>
+    Private Function SetFocus(ByVal plngHandle As Long) As IntPtr
+        Return SetFocusApi(New IntPtr(plngHandle))
+    End Function
+    ''' <summary>The list's change event: the same refresh as when the list completes one.</summary>
+    Private Sub ObjListOrd_ItemsChanged(ByVal pobjSender As Object, ByVal e As FasTradeListview.ItemsChangedEventArgs)
+        FormListOrder_RefreshComplete(pobjSender, e)
+    End Sub
+    Private Sub EnableDisableControls(ByVal pblnEnable As Boolean)
+        frmListOrders_EnableDisable(pblnEnable)
+    End Sub
+    Private Sub AdjustQtyAndNavDecimal()
+        AdjustAvgPrcDecimal()
+    End Sub
+    Private Sub LoadOrderBookFirstTime(ByVal pstrData As String)
+        PopulateOrdersList(pstrData)
+    End Sub
+    ''' <summary>The order list reply of a request: the list is filled from it.</summary>
+    Private Sub ProcessListOrdersResponse(ByVal pstrResponse As String)
+        PopulateOrdersList(pstrResponse)
+    End Sub
+    ''' <summary>The reply of a modification sent from the book: the list is refreshed from it.</summary>
+    Private Sub PerformOrdModResponse(ByVal pstrResponse As String)
+        RefreshOrdersList(pstrResponse)
+    End Sub
+    ''' <summary>The reply of a request for the book or of an order sent from it.</summary>
+    Public Sub RefreshForm(ByVal pstrResult As String, ByVal pstrOrdNumber As String)
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New del_RefreshForm(AddressOf RefreshForm), New Object() {pstrResult, pstrOrdNumber})
+            Return
+        End If
+        PopulateOrdersList(pstrResult)
+    End Sub
+    ''' <summary>The ids of the chosen orders (the checked ones where the list shows check boxes, else the selected ones), comma separated.</summary>
+    Private Function GetSelectedOEID(ByVal pblnChecked As Boolean) As String
+        Dim lintColumn As Integer = vsvlistOrders.GetColumnIndex(Constants.Orders.OE_ID)
+        Dim lobjIds As New List(Of String)
+        Dim lobjItems As ArrayList = If(pblnChecked AndAlso vsvlistOrders.CheckBoxes, vsvlistOrders.CheckedItems, vsvlistOrders.SelectedItems)
+        If lintColumn < 0 OrElse lobjItems Is Nothing Then Return String.Empty
+        For Each lobjItem As ListViewItem In lobjItems
+            lobjIds.Add(lobjItem.SubItems(lintColumn).Text.Trim)
+        Next
+        Return String.Join(CHR_COMMA, lobjIds)
+    End Function
+    ''' <summary>The order ids a cancellation sends: all the orders of the book or the chosen ones.</summary>
+    Private Function BuildDELMessage(ByVal pblnAll As Boolean) As String
+        If pblnAll Then Return GetAllOEIDs()
+        Return GetSelectedOEID(True)
+    End Function
+    ''' <summary>The book type chosen in the filter.</summary>
+    Private Function GetView(ByVal pblnAll As Boolean) As String
+        If pblnAll OrElse cmbbooktype.SelectedIndex < 0 Then Return GeneralClass.GetDefaultToken
+        Return CStr(cmbbooktype.SelectedIndex)
+    End Function
+    ''' <summary>The same requests, sent through the order server.</summary>
+    Private Sub AddToIncomingQueue(ByVal pstrServlet As String, ByVal pstrParameters() As String, ByVal pstrValues() As String, ByVal pblnSecure As Boolean, ByVal pstrAction As String, ByVal pstrOrderNumber As String)
+        GetDataFromInteractiveServer(pstrServlet, pstrParameters, pstrValues, pblnSecure, Nothing, False, pstrOrderNumber)
+    End Sub
+    Private Sub ApplyCurrentFilters(ByVal pobjSource As Object, ByVal pblnReset As Boolean)
+        If pblnReset Then vsvlistOrders.ResetColumnFiltering()
+        ReApplyFilters(pobjSource, EventArgs.Empty)
+    End Sub
+    ''' <summary>Gives the focus back to the main window.</summary>
+    Private Sub SendFocusBack(ByVal pblnToMainWindow As Boolean)
+        If pblnToMainWindow AndAlso OMSMDI IsNot Nothing Then OMSMDI.Activate()
+    End Sub
+    Private Sub CloseTabbedForm(ByVal pblnHide As Boolean)
+        If pblnHide Then Me.Hide() Else Me.Close()
+    End Sub
+    Private Sub CDOrderNotSelected()
+        ShowMessages.ShowMessage(Me, Constants.ErrorMessages.SELECT_VALID_ORDER, CurrentSession.ApplicationTitle, Text, MessageBoxIcon.Information)
+    End Sub
+    Private Sub CDSymbolToModify()
+        ShowMessages.ShowMessage(Me, Constants.General.ERROR_NO_SCRIP_SELECTED, CurrentSession.ApplicationTitle, Text, MessageBoxIcon.Information)
+    End Sub
+    Private Sub CDTradesNoOrders()
+        ShowMessages.ShowMessage(Me, Constants.Orders.NO_ORDERS_TO_CANCEL, CurrentSession.ApplicationTitle, Text, MessageBoxIcon.Information)
+    End Sub
+    ''' <summary>Shows the rows of the list after a fill.</summary>
+    Private Sub AddRecordsToListview(ByVal pblnRefresh As Boolean)
+        If pblnRefresh Then vsvlistOrders.Invalidate()
+    End Sub
 #End Region
 
 #Region "Requests"

@@ -93,7 +93,7 @@ Partial Public Class frmListOrders
                        ByVal pstrToken As String, ByVal pstrSymbol As String, ByVal pstrSeries As String, ByVal pstrInstrumentType As String,
                        ByVal pstrExpiryDate As String, ByVal pstrStrikePrice As String, ByVal pstrOptionType As String, ByVal pstrBuySellIndicator As String,
                        ByVal pstrIntraDay As String, ByVal pstrGroup As String, ByVal pstrBookType As String, ByVal pstrAggregate As String,
-                       ByVal pstrStatus As String, ByVal pobjStartTime As Date, ByVal pobjEndTime As Date)
+                       ByVal pstrStatus As String, Optional ByVal pobjStartTime As Date = Nothing, Optional ByVal pobjEndTime As Date = Nothing)
 
 
         Dim lstrStartTime As String

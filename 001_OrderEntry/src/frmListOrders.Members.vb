@@ -636,6 +636,86 @@ Partial Public Class frmListOrders
     End Sub
 #End Region
 
+#Region "Listing the book"
+    ''' <summary>The filter of the book under the name its openers call it by: the same values as the
+    ''' filter control's fill, with the from and to times where they are given.</summary>
+    Private Sub SetListOrderFilter(ByVal account As String, ByVal exchange As String, ByVal market As String, ByVal segment As String, ByVal token As String, ByVal symbol As String, ByVal series As String, ByVal instrumentType As String, ByVal displayExpiryDate As String, ByVal strikePrice As String, ByVal optionType As String, ByVal buySell As String, ByVal intraday As String, ByVal group As String, ByVal bookType As String, ByVal aggregate As String, ByVal status As String, ByVal expiryDate As String, ByVal orderNo As String, Optional ByVal pstrStartTime As String = "", Optional ByVal pstrEndTime As String = "")
+        PrepareRequestFields()
+        Populate(account, exchange, market, segment, token, symbol, series, instrumentType, displayExpiryDate, strikePrice, optionType, buySell, intraday, group, bookType, aggregate, status, expiryDate, orderNo)
+        If pstrStartTime.Length > 0 Then userFields(21) = pstrStartTime
+        If pstrEndTime.Length > 0 Then userFields(22) = pstrEndTime
+    End Sub
+
+    ''' <summary>The request's field names and value slots, made once.</summary>
+    Private Sub PrepareRequestFields()
+        If strFields IsNot Nothing Then Return
+        ReDim strFields(25)
+        ReDim userFields(25)
+        ReDim strNeighbourFields(1)
+        ReDim repoNeighbourFields(18)
+        ReDim FrontOfficeFields(18)
+        PoputalFields()
+        mblnFirstTime = True
+    End Sub
+
+    ''' <summary>Lists the book: clears it first when asked, then lists as ListOrders does.</summary>
+    Public Sub ListOrder(ByVal pblnGetValuesFromControl As Boolean, ByVal pblnSetPrefix As Boolean, ByVal pblnClearList As Boolean, ByVal pstrOrdNum As String, ByVal pstrUsId As String, ByVal pstrExch As String, ByVal pstrToken As String, ByVal pstrTrdNum As String, ByVal pstrOrdTrnsCd As String, ByVal pobjRecordHelper As RecordHelper)
+        If pblnClearList AndAlso pobjRecordHelper Is Nothing AndAlso Not Me.InvokeRequired Then EmptyOrdersList()
+        ListOrders(pblnGetValuesFromControl, pblnSetPrefix, pstrOrdNum, pstrUsId, pstrExch, pstrToken, pstrTrdNum, pstrOrdTrnsCd, pobjRecordHelper)
+    End Sub
+
+    ''' <summary>
+    ''' Lists the book: an order's record that arrives is put in the list; otherwise the filter is read
+    ''' from the filter control where asked (the order number, account, exchange and token given take
+    ''' the control's place) and the order list is asked of the server, whose reply fills the list.
+    ''' </summary>
+    Public Sub ListOrders(ByVal pblnGetValuesFromControl As Boolean, ByVal pblnSetPrefix As Boolean, ByVal pstrOrdNum As String, ByVal pstrUsId As String, ByVal pstrExch As String, ByVal pstrToken As String, ByVal pstrTrdNum As String, ByVal pstrOrdTrnsCd As String, ByVal pobjRecordHelper As RecordHelper)
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New del_ListOrders(AddressOf ListOrders), pblnGetValuesFromControl, pblnSetPrefix, pstrOrdNum, pstrUsId, pstrExch, pstrToken, pstrTrdNum, pstrOrdTrnsCd, pobjRecordHelper)
+            Return
+        End If
+        SetPrefix(pblnSetPrefix)
+        If pobjRecordHelper IsNot Nothing Then
+            vsvlistOrders.SetMessage(pobjRecordHelper)
+            Return
+        End If
+        PrepareRequestFields()
+        If pblnGetValuesFromControl Then ListOrderFilter(pstrOrdNum, pstrUsId, pstrExch, pstrToken)
+        GetRequestData(OrderConstants.URL_LIST_ORDER, strFields, userFields, False)
+    End Sub
+#End Region
+
+#Region "Windows and lists of the session"
+    Private g_colMDIChildWindows As New ArrayList
+    Private FormsColl As New ArrayList
+    Private objKeyMap As Object
+    Private frmViewOrder As New Form
+    ''' <summary>The tab bar of the main window; the book opens without one.</summary>
+    Private MDITabs As System.Windows.UIElement
+    ''' <summary>The client the book is opened for from the investor-wise position.</summary>
+    Private NotInheritable Class frmInvestorWisePosition
+        Public Shared CustUserId As String = ""
+    End Class
+    ''' <summary>The order connection and the exchange table of the main window.</summary>
+    Private NotInheritable Class FTIWindow
+        Public Shared ReadOnly Property CurrentInstance As FTIWindow
+            Get
+                Return New FTIWindow
+            End Get
+        End Property
+        Public ReadOnly Property ConnectedToServer As Boolean
+            Get
+                Return gobjInteractiveSocket IsNot Nothing AndAlso gobjInteractiveSocket.ConnectedToServer
+            End Get
+        End Property
+        Public ReadOnly Property ScripBar As UtilityEMS
+            Get
+                Return UtilityEMS.GetInstance
+            End Get
+        End Property
+    End Class
+#End Region
+
 #Region "Requests"
     Private Function SendData(ByVal pstrServlet As String, ByVal pstrParameters() As String, ByVal pstrValues() As String, ByVal pblnSecure As Boolean, ByVal pobjDelegate As [Delegate], ByVal pblnIsOrderBook As Boolean, ByVal pstrOrderNumber As String) As String
         Return GetDataFromServer(pstrServlet, pstrParameters, pstrValues, pblnSecure, pobjDelegate, pblnIsOrderBook, pstrOrderNumber)

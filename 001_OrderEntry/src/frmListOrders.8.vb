@@ -14,6 +14,8 @@ Imports System.Web
 Imports System.Reflection
 Imports MiteVia.BroadcastHelper
 Imports System.Configuration
+Imports ContractCustom = Utilities.ContractBase
+Imports SecurityCustom = Utilities.SecurityBase
 
 Partial Public Class frmListOrders
     Inherits cmpForm
@@ -56,7 +58,7 @@ Partial Public Class frmListOrders
             ' With nothing selected but rows present, the first row is selected and handled as a
             ' single-order edit. As a result, selectedItemsCount stays 0 below only when the list
             ' is empty.
-            lvwOrders.SetFocusNSelection(0)
+            lvwOrders.SetFocusNSelection(0, True)
             m_SelectOrder = lvwOrders.Items.Item(0)
             selectedItemsCount = 1
         End If

@@ -641,7 +641,7 @@ Partial Public Class frmListOrders
     ''' filter control's fill, with the from and to times where they are given.</summary>
     Private Sub SetListOrderFilter(ByVal account As String, ByVal exchange As String, ByVal market As String, ByVal segment As String, ByVal token As String, ByVal symbol As String, ByVal series As String, ByVal instrumentType As String, ByVal displayExpiryDate As String, ByVal strikePrice As String, ByVal optionType As String, ByVal buySell As String, ByVal intraday As String, ByVal group As String, ByVal bookType As String, ByVal aggregate As String, ByVal status As String, ByVal expiryDate As String, ByVal orderNo As String, Optional ByVal pstrStartTime As String = "", Optional ByVal pstrEndTime As String = "")
         PrepareRequestFields()
-        Populate(account, exchange, market, segment, token, symbol, series, instrumentType, displayExpiryDate, strikePrice, optionType, buySell, intraday, group, bookType, aggregate, status, expiryDate, orderNo)
+        Populate(account, exchange, market, segment, token, symbol, series, instrumentType, displayExpiryDate, strikePrice, optionType, buySell, intraday, group, bookType, aggregate, status, expiryDate, orderNo, String.Empty, String.Empty)
         If pstrStartTime.Length > 0 Then userFields(21) = pstrStartTime
         If pstrEndTime.Length > 0 Then userFields(22) = pstrEndTime
     End Sub
@@ -659,7 +659,7 @@ Partial Public Class frmListOrders
     End Sub
 
     ''' <summary>Lists the book: clears it first when asked, then lists as ListOrders does.</summary>
-    Public Sub ListOrder(ByVal pblnGetValuesFromControl As Boolean, ByVal pblnSetPrefix As Boolean, ByVal pblnClearList As Boolean, ByVal pstrOrdNum As String, ByVal pstrUsId As String, ByVal pstrExch As String, ByVal pstrToken As String, ByVal pstrTrdNum As String, ByVal pstrOrdTrnsCd As String, ByVal pobjRecordHelper As RecordHelper)
+    Public Sub ListOrder(Optional ByVal pblnGetValuesFromControl As Boolean = True, Optional ByVal pblnSetPrefix As Boolean = True, Optional ByVal pblnClearList As Boolean = True, Optional ByVal pstrOrdNum As String = "", Optional ByVal pstrUsId As String = "", Optional ByVal pstrExch As String = "", Optional ByVal pstrToken As String = "", Optional ByVal pstrTrdNum As String = "", Optional ByVal pstrOrdTrnsCd As String = "", Optional ByVal pobjRecordHelper As RecordHelper = Nothing)
         If pblnClearList AndAlso pobjRecordHelper Is Nothing AndAlso Not Me.InvokeRequired Then EmptyOrdersList()
         ListOrders(pblnGetValuesFromControl, pblnSetPrefix, pstrOrdNum, pstrUsId, pstrExch, pstrToken, pstrTrdNum, pstrOrdTrnsCd, pobjRecordHelper)
     End Sub
@@ -714,6 +714,116 @@ Partial Public Class frmListOrders
             End Get
         End Property
     End Class
+#End Region
+
+#Region "More routines the partial files call under other names"
+    ''' <summary>The main window, which shows the broadcast line of an order sent from the book.</summary>
+    Private ReadOnly Property BroadcastHelper As frmMDI
+        Get
+            Return gfrmMDIMain
+        End Get
+    End Property
+    Private ReadOnly Property ORDER_MODIFICATION_TRANSCODE As Integer
+        Get
+            Return Constants.Orders.ORDER_MODIFICATION_TRANSCODE
+        End Get
+    End Property
+    ''' <summary>Texts of the cancellation.</summary>
+    Private NotInheritable Class Resources
+        Public Const CancelMsg As String = "CancelMsg"
+        Public Const NoOrderSelected As String = "NoOrderSelected"
+        Public Const ModifyPrevOrderBeforeCncl As String = "ModifyPrevOrderBeforeCncl"
+    End Class
+    ''' <summary>The confirmation boxes of the book.</summary>
+    Private NotInheritable Class CommonDialog
+        Public Shared EnableCommonDialog As Boolean = True
+        Public Shared Function RoutedWPFMsg(ByVal pobjOwner As IWin32Window, ByVal pstrText As String, ByVal pstrTitle As String, ByVal pobjButtons As MessageBoxButtons, ByVal pobjIcon As MessageBoxIcon, ByVal pstrHeading As String) As DialogResult
+            Return ShowMessages.ShowMessage(pobjOwner, pstrText, pstrTitle, pstrHeading, pobjButtons, pobjIcon)
+        End Function
+    End Class
+    ''' <summary>The scrip master of the contract being traded.</summary>
+    Private NotInheritable Class Info
+        Public Shared ReadOnly Token As New Info
+        Public ReadOnly Property CurrentContractInfo As Info
+            Get
+                Return Me
+            End Get
+        End Property
+        Public ReadOnly Property ScriptDetails As UtilityScript
+            Get
+                Return gobjUtilityScript
+            End Get
+        End Property
+    End Class
+    ''' <summary>The book's trade-wise columns that are kept on a deletion, by exchange, market and side.</summary>
+    Private ExchangeWiseNoDeletingColumnIndex As New Hashtable
+    ''' <summary>The type of an order as the server reply writes it, as the order entry takes it.</summary>
+    Private Function MapResponseStringToOrderType(ByVal pstrOrderType As String) As String
+        Return GetOrderString(pstrOrderType)
+    End Function
+    ''' <summary>The controls are kept from use while a release is sent.</summary>
+    Private Sub QuantityNCurrencyMarketField(ByVal pblnEnable As Boolean)
+        frmListOrders_EnableDisable(pblnEnable)
+    End Sub
+    ''' <summary>The scrips of the chosen orders, for the market watch a search opens.</summary>
+    Private Sub [Redim]()
+        mlstSearchCollection = SetTradeSubscription()
+    End Sub
+    ''' <summary>Escape in the filter gives the list the focus.</summary>
+    Private Sub SearchControl_PreviewKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+        If e.KeyCode = Keys.Escape Then vsvlistOrders.Focus()
+    End Sub
+    ''' <summary>Counts a row into the totals of the book.</summary>
+    Private Sub SetOrderCount(ByVal pintIndex As Integer, ByVal pblnDecrement As Boolean)
+        IncrementOrDecrementTotals(pintIndex, pblnDecrement)
+    End Sub
+    Private Sub UpdateRowState(ByVal pintIndex As Integer, ByVal pblnDecrement As Boolean)
+        IncrementOrDecrementTotals(pintIndex, pblnDecrement)
+    End Sub
+    ''' <summary>The totals of the rows shown, for a user who is no administrator.</summary>
+    Private Sub ResetVisibleTradeStats()
+        IncrementOrDecrementTotals()
+    End Sub
+    ''' <summary>A book that is not closed stays open behind the main window.</summary>
+    Private Sub setTaskbarItemClicked(ByVal pblnHide As Boolean)
+        If pblnHide Then Me.Hide()
+    End Sub
+    ''' <summary>The list's columns are read before a request.</summary>
+    Private Sub InitializeETIScreens(ByVal pblnForce As Boolean)
+        setColumnOrder()
+    End Sub
+    ''' <summary>A message of the notification handling, in the window's status bar.</summary>
+    Private Sub mDisplayMessage(ByVal pstrMessage As String)
+        sbarTotal.Text = If(pstrMessage, String.Empty)
+    End Sub
+    Private Sub SetScrollTrue()
+        vsvlistOrders.Scrollable = True
+    End Sub
+    ''' <summary>Cancels the chosen order through the order connection.</summary>
+    Private Function CancelOrderViaSocket() As Boolean
+        CancelOrderNew()
+        Return True
+    End Function
+    ''' <summary>The transaction code of the chosen order.</summary>
+    Private Function GetTraAnno(ByVal pblnAll As Boolean) As String
+        Return vsvlistOrders.GetSelectedValue(Constants.Orders.OE_TRANSCODE)
+    End Function
+    ''' <summary>Sends a new limit price for several orders through the order connection; False when it is not connected or the server refuses.</summary>
+    Private Function EnableMultiOrdersEdit(ByVal pstrOrderIds As String, ByVal pstrQuantity As String, ByVal pstrLimitPrice As String, ByVal pstrExchange As String, ByVal pstrMarket As String) As Boolean
+        If Not FTIWindow.CurrentInstance.ConnectedToServer Then Return False
+        Dim lstrNames() As String = {Constants.Orders.OE_ID, Constants.Orders.OE_TRANSCODE, OE_QUANTITY, OE_LIMIT_PRICE}
+        Dim lstrValues() As String = {pstrOrderIds, CStr(ORDER_MODIFICATION_TRANSCODE), pstrQuantity, pstrLimitPrice}
+        Dim lobjReply As New RecordHelper(GetDataFromInteractiveServer(Constants.Orders.SERVLET_NAME_EDIT_ORDER, lstrNames, lstrValues))
+        Return lobjReply.getField(0, 0) = SOCKET_FLAG_SUCCESS
+    End Function
+    ''' <summary>F5 lists the book again.</summary>
+    Private Sub OnF5Key(ByVal pobjDockManager As Object, ByVal pblnDocked As Boolean)
+        ListOrder()
+    End Sub
+    ''' <summary>The account prefix of the broker's back office.</summary>
+    Private Function CURRENT_PREFIX() As String
+        Return LoginBackOfficeIdControl.BackOffice.AccountPrefix
+    End Function
 #End Region
 
 #Region "Requests"
@@ -863,7 +973,6 @@ Partial Public Class frmListOrders
     Private Const _TokenColumnName As String = "TOKEN"
     Private Const OE_QUANTITY As String = "Quantity"
     Private Const OE_LIMIT_PRICE As String = "LimitPrice"
-    Private Const ORDER_MODIFICATION_TRANSCODE As String = "2"
     Private Const GetDateFilter As String = "HH:mm:ss"
     Private Const ORDERFAILED As String = "Order failed"
     Private Const ORDEREDITENTERED As String = "Order modification entered at "

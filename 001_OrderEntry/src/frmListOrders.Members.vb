@@ -129,6 +129,11 @@ Partial Public Class frmListOrders
             Return gfrmMDIMain
         End Get
     End Property
+    Private ReadOnly Property MainForm As frmMDI
+        Get
+            Return gfrmMDIMain
+        End Get
+    End Property
     Private ReadOnly Property GenericTransfer As frmMDI
         Get
             Return gfrmMDIMain
@@ -151,6 +156,11 @@ Partial Public Class frmListOrders
         End Get
     End Property
     Private ReadOnly Property M_OBJUSERBEAN As UtilityLoginDetails
+        Get
+            Return gobjUtilityLoginDetails
+        End Get
+    End Property
+    Private ReadOnly Property objUserBean As UtilityLoginDetails
         Get
             Return gobjUtilityLoginDetails
         End Get
@@ -369,10 +379,10 @@ Partial Public Class frmListOrders
             End Get
         End Property
         Public Shared Function ShowMessage(ByVal pobjOwner As IWin32Window, ByVal pstrText As String, ByVal pstrTitle As String, ByVal pstrHeading As String, ByVal pobjButtons As MessageBoxButtons, ByVal pobjIcon As MessageBoxIcon) As DialogResult
-            Return ShowMessages.ShowMessage(pobjOwner, pstrText, pstrTitle, pstrHeading, pobjButtons, pobjIcon)
+            Return ShowMessageBox(pobjOwner, pstrText, pstrTitle, pstrHeading, pobjButtons, pobjIcon)
         End Function
         Public Shared Function ShowMessage(ByVal pobjOwner As IWin32Window, ByVal pstrText As String, ByVal pstrTitle As String, ByVal pstrHeading As String, ByVal pobjIcon As MessageBoxIcon) As DialogResult
-            Return ShowMessages.ShowMessage(pobjOwner, pstrText, pstrTitle, pstrHeading, pobjIcon)
+            Return ShowMessageBox(pobjOwner, pstrText, pstrTitle, pstrHeading, pobjIcon)
         End Function
         Public Shared Function requestData(ByVal pstrServlet As String, ByVal pstrParameters() As String, ByVal pstrValues() As String, ByVal pblnSecure As Boolean, ByVal pobjDelegate As [Delegate], ByVal pblnIsOrderBook As Boolean, ByVal pstrOrderNumber As String) As String
             Return GetDataFromServer(pstrServlet, pstrParameters, pstrValues, pblnSecure, pobjDelegate, pblnIsOrderBook, pstrOrderNumber)
@@ -549,6 +559,15 @@ Partial Public Class frmListOrders
         End Get
     End Property
     Private Const SPACE As String = " "
+    Private Const COMMA As String = ","
+    ''' <summary>Starts the book's filter from the scrip given: its symbol, series, instrument, exchange and market.</summary>
+    Private Sub InitTemplate(ByVal pstrSymbol As String, ByVal pstrSeries As String, ByVal pstrInstrumentName As String, ByVal pstrExchange As String, ByVal pstrMarket As String)
+        SetSymbol = pstrSymbol
+        SetSeries = pstrSeries
+        SetInstrumentName = pstrInstrumentName
+        If pstrExchange.Length > 0 Then SetExchange = pstrExchange
+        If pstrMarket.Length > 0 Then ucReadLM.selectedMarket = pstrMarket
+    End Sub
     Private Delegate Sub SetDelegatedString(ByVal pstrData As String)
     Private Delegate Sub FunctionCallDelegate(ByVal pblnEnable As Boolean)
     Private Delegate Sub InvokeDelegate()
@@ -622,13 +641,13 @@ Partial Public Class frmListOrders
         If pblnHide Then Me.Hide() Else Me.Close()
     End Sub
     Private Sub CDOrderNotSelected()
-        ShowMessages.ShowMessage(Me, Constants.ErrorMessages.SELECT_VALID_ORDER, CurrentSession.ApplicationTitle, Text, MessageBoxIcon.Information)
+        ShowMessageBox(Me, Constants.ErrorMessages.SELECT_VALID_ORDER, CurrentSession.ApplicationTitle, Text, MessageBoxIcon.Information)
     End Sub
     Private Sub CDSymbolToModify()
-        ShowMessages.ShowMessage(Me, Constants.General.ERROR_NO_SCRIP_SELECTED, CurrentSession.ApplicationTitle, Text, MessageBoxIcon.Information)
+        ShowMessageBox(Me, Constants.General.ERROR_NO_SCRIP_SELECTED, CurrentSession.ApplicationTitle, Text, MessageBoxIcon.Information)
     End Sub
     Private Sub CDTradesNoOrders()
-        ShowMessages.ShowMessage(Me, Constants.Orders.NO_ORDERS_TO_CANCEL, CurrentSession.ApplicationTitle, Text, MessageBoxIcon.Information)
+        ShowMessageBox(Me, Constants.Orders.NO_ORDERS_TO_CANCEL, CurrentSession.ApplicationTitle, Text, MessageBoxIcon.Information)
     End Sub
     ''' <summary>Shows the rows of the list after a fill.</summary>
     Private Sub AddRecordsToListview(ByVal pblnRefresh As Boolean)
@@ -738,7 +757,7 @@ Partial Public Class frmListOrders
     Private NotInheritable Class CommonDialog
         Public Shared EnableCommonDialog As Boolean = True
         Public Shared Function RoutedWPFMsg(ByVal pobjOwner As IWin32Window, ByVal pstrText As String, ByVal pstrTitle As String, ByVal pobjButtons As MessageBoxButtons, ByVal pobjIcon As MessageBoxIcon, ByVal pstrHeading As String) As DialogResult
-            Return ShowMessages.ShowMessage(pobjOwner, pstrText, pstrTitle, pstrHeading, pobjButtons, pobjIcon)
+            Return ShowMessageBox(pobjOwner, pstrText, pstrTitle, pstrHeading, pobjButtons, pobjIcon)
         End Function
     End Class
     ''' <summary>The scrip master of the contract being traded.</summary>
@@ -867,17 +886,17 @@ Partial Public Class frmListOrders
         End Get
     End Property
     Private Function OpenMessageBox(ByVal pobjOwner As IWin32Window, ByVal pstrText As String, ByVal pobjTitleOwner As Form, ByVal pstrHeading As String, ByVal pobjIcon As MessageBoxIcon) As DialogResult
-        Return ShowMessages.ShowMessage(pobjOwner, pstrText, CurrentSession.ApplicationTitle, pstrHeading, pobjIcon)
+        Return ShowMessageBox(pobjOwner, pstrText, CurrentSession.ApplicationTitle, pstrHeading, pobjIcon)
     End Function
     Private Function OpenMessageBox(ByVal pobjOwner As IWin32Window, ByVal pstrText As String, ByVal pobjTitleOwner As Form, ByVal pstrHeading As String, ByVal pobjButtons As MessageBoxButtons, ByVal pobjIcon As MessageBoxIcon) As DialogResult
-        Return ShowMessages.ShowMessage(pobjOwner, pstrText, CurrentSession.ApplicationTitle, pstrHeading, pobjButtons, pobjIcon)
+        Return ShowMessageBox(pobjOwner, pstrText, CurrentSession.ApplicationTitle, pstrHeading, pobjButtons, pobjIcon)
     End Function
     Private Enum SEVERITY
         NORMAL
         HIGH
     End Enum
     Private Sub ShowMessageInMessagePanel(ByVal pobjOwner As IWin32Window, ByVal pstrText As String, ByVal penmSeverity As SEVERITY, ByVal pstrHeading As String, ByVal pobjIcon As MessageBoxIcon)
-        ShowMessages.ShowMessage(pobjOwner, pstrText, CurrentSession.ApplicationTitle, pstrHeading, pobjIcon)
+        ShowMessageBox(pobjOwner, pstrText, CurrentSession.ApplicationTitle, pstrHeading, pobjIcon)
     End Sub
     Private Enum ButtonType
         OK
@@ -892,7 +911,7 @@ Partial Public Class frmListOrders
         Return MessageBoxButtons.OK
     End Function
     Private Function RoutedWPFMsg(ByVal pobjOwner As IWin32Window, ByVal pstrText As String, ByVal pstrTitle As String, ByVal pobjButtons As MessageBoxButtons, ByVal pobjIcon As MessageBoxIcon, ByVal pstrHeading As String) As DialogResult
-        Return ShowMessages.ShowMessage(pobjOwner, pstrText, pstrTitle, pstrHeading, pobjButtons, pobjIcon)
+        Return ShowMessageBox(pobjOwner, pstrText, pstrTitle, pstrHeading, pobjButtons, pobjIcon)
     End Function
 #End Region
 

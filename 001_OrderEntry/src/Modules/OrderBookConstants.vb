@@ -55,6 +55,9 @@ Namespace Constants
     Partial Friend Class Menu
         Public Const MENU_SEARCH As String = "MENU_SEARCH"
     End Class
+    Partial Friend NotInheritable Class Symbols
+        Public Const PERIOD As String = "."
+    End Class
     Partial Friend Class MarketResource
         Public Const MARKET_ID As String = "MARKET_ID"
         Public Const EXCHANGE_ID As String = "EXCHANGE_ID"

@@ -37,7 +37,7 @@ Partial Public Class frmListNetPosition
     Private Sub frmListNetPosition_Closing(ByVal Sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
         ' Holding the list's lock keeps the teardown below from interleaving with other code that
         ' locks the same list.
-        SyncLock ListNetPosition
+        SyncLock NetPositionList
             ' Removing the form from the active forms list while it is only hidden keeps a hidden
             ' form out of that list.
             Renmerioglobal.g_fmActiveForms.Remove(Me)
@@ -46,7 +46,7 @@ Partial Public Class frmListNetPosition
             ' state and can be shown again. Hiding through BeginInvoke runs after this handler
             ' returns.
             e.Cancel = True
-            ListNetPosition.BeginInvoke(New MethodInvoker(Sub()
+            NetPositionList.BeginInvoke(New MethodInvoker(Sub()
                                                              Me.Hide()
                                                          End Sub))
             If Renmerioglobal.g_bIsDesktopMode = False Then
@@ -93,7 +93,7 @@ Partial Public Class frmListNetPosition
 
         Try
             ' An empty first cell is treated as an empty list.
-            If ListNetPosition.GetItemAt(0, 0) = General.emptyString Then
+            If NetPositionList.GetItemAt(0, 0) = General.emptyString Then
                 g_maps.DisplayMessage(Me, rm.GetString(MsgType_Active.PositionListEmpty), g_strApplicationPath, Text, MessageBoxIcon.Asterisk)
                 Exit Sub
             End If
@@ -103,8 +103,8 @@ Partial Public Class frmListNetPosition
             ' last field. Example with two sent rows of 7 fields each: row 0 uses 0-6 with
             ' positionType at 7, row 1 uses 8-14 with positionType at 15. Each row needs at most
             ' 10 slots, and the 3 trailer entries fit in the +4.
-            Dim dataKeys(ListNetPosition.GetItemCount * 10 + 4) As String
-            Dim dataValues(ListNetPosition.GetItemCount * 10 + 4) As String
+            Dim dataKeys(NetPositionList.GetItemCount * 10 + 4) As String
+            Dim dataValues(NetPositionList.GetItemCount * 10 + 4) As String
             Dim listIndex As Integer = 0
 
             ' When m_blnSquareOffConfirmation is True the prompt is skipped and the square-off
@@ -116,63 +116,63 @@ Partial Public Class frmListNetPosition
             EnableControls(False)
             m_timerSymRefresh.Start()
 
-            For index = 0 To ListNetPosition.GetItemCount - 1
-                Dim currentObject As Object = ListNetPosition.GetModelObject(index)
-                Dim squareOffValue As String = ListNetPosition.GetValueOfObjectAt(currentObject, 0)
+            For index = 0 To NetPositionList.GetItemCount - 1
+                Dim currentObject As Object = NetPositionList.GetModelObject(index)
+                Dim squareOffValue As String = NetPositionList.GetValueOfObjectAt(currentObject, 0)
                 ' Only rows whose first column parses to a number above 0 are sent. A non-numeric
                 ' value makes CDbl throw, which ends the whole request in the Catch with nothing
                 ' sent.
                 If squareOffValue IsNot Nothing AndAlso squareOffValue.Trim <> General.emptyString AndAlso CDbl(squareOffValue.Trim) > 0 Then
-                    For i = 0 To ListNetPosition.Columns.Count - 1
-                        If ListNetPosition.Columns.Item(i).Text.ToUpper = General.InstrumentIDColumnName.ToUpper Then
+                    For i = 0 To NetPositionList.Columns.Count - 1
+                        If NetPositionList.Columns.Item(i).Text.ToUpper = General.InstrumentIDColumnName.ToUpper Then
                             ' Keys carry the list row index, not a count of sent rows, so rows
                             ' skipped for a non-positive first column leave gaps in the numbering.
                             dataKeys(index + listIndex) = General.instrumentId & index
-                            dataValues(index + listIndex) = ListNetPosition.GetValueOfObjectAt(currentObject, i)
+                            dataValues(index + listIndex) = NetPositionList.GetValueOfObjectAt(currentObject, i)
                             listIndex += 1
                         End If
-                        If ListNetPosition.Columns.Item(i).Text.ToUpper = General.TokenColumnName.ToUpper Then
+                        If NetPositionList.Columns.Item(i).Text.ToUpper = General.TokenColumnName.ToUpper Then
                             dataKeys(index + listIndex) = General.token & index
-                            token = ListNetPosition.GetValueOfObjectAt(currentObject, i)
+                            token = NetPositionList.GetValueOfObjectAt(currentObject, i)
                             dataValues(index + listIndex) = token
                             listIndex += 1
                         End If
-                        If ListNetPosition.Columns.Item(i).Text.ToUpper = rm.GetString(MsgType_Active.TradingSymbolHeader).ToUpper Then
+                        If NetPositionList.Columns.Item(i).Text.ToUpper = rm.GetString(MsgType_Active.TradingSymbolHeader).ToUpper Then
                             dataKeys(index + listIndex) = General.tradingSymbol & index
-                            dataValues(index + listIndex) = ListNetPosition.GetValueOfObjectAt(currentObject, i)
+                            dataValues(index + listIndex) = NetPositionList.GetValueOfObjectAt(currentObject, i)
                             tradingSymbol = dataValues(index + listIndex)
                             listIndex += 1
                         End If
-                        If ListNetPosition.Columns.Item(i).Text = rm.GetString(MsgType_Active.ColumnNameNetQty) Then
+                        If NetPositionList.Columns.Item(i).Text = rm.GetString(MsgType_Active.ColumnNameNetQty) Then
                             dataKeys(index + listIndex) = General.quantity & index
-                            dataValues(index + listIndex) = ListNetPosition.GetValueOfObjectAt(currentObject, i)
+                            dataValues(index + listIndex) = NetPositionList.GetValueOfObjectAt(currentObject, i)
                             listIndex += 1
                         End If
-                        If ListNetPosition.Columns.Item(i).Text.ToUpper = General.ExchangeColumnName.ToUpper Then
+                        If NetPositionList.Columns.Item(i).Text.ToUpper = General.ExchangeColumnName.ToUpper Then
                             dataKeys(index + listIndex) = General.exchangeId & index
-                            dataValues(index + listIndex) = ListNetPosition.GetValueOfObjectAt(currentObject, i)
+                            dataValues(index + listIndex) = NetPositionList.GetValueOfObjectAt(currentObject, i)
                             listIndex += 1
                         End If
-                        If ListNetPosition.Columns.Item(i).Text.ToUpper = General.InstrumentTypeColumnName.ToUpper Then
+                        If NetPositionList.Columns.Item(i).Text.ToUpper = General.InstrumentTypeColumnName.ToUpper Then
                             dataKeys(index + listIndex) = General.instrumentType & index
-                            dataValues(index + listIndex) = ListNetPosition.GetValueOfObjectAt(currentObject, i)
+                            dataValues(index + listIndex) = NetPositionList.GetValueOfObjectAt(currentObject, i)
                             listIndex += 1
                         End If
-                        If ListNetPosition.Columns.Item(i).Text.ToUpper = General.OptionTypeColumnName.ToUpper Then
+                        If NetPositionList.Columns.Item(i).Text.ToUpper = General.OptionTypeColumnName.ToUpper Then
                             dataKeys(index + listIndex) = General.optionType & index
-                            dataValues(index + listIndex) = ListNetPosition.GetValueOfObjectAt(currentObject, i)
+                            dataValues(index + listIndex) = NetPositionList.GetValueOfObjectAt(currentObject, i)
                             listIndex += 1
                         End If
                         ' Expiry and strike are added only for the F&O category.
                         If ComboCategory.Text = General.fnoText Then
-                            If ListNetPosition.Columns.Item(i).Text.ToUpper = General.ExpiryColumnName.ToUpper Then
+                            If NetPositionList.Columns.Item(i).Text.ToUpper = General.ExpiryColumnName.ToUpper Then
                                 dataKeys(index + listIndex) = General.expiry & index
-                                dataValues(index + listIndex) = ListNetPosition.GetValueOfObjectAt(currentObject, i)
+                                dataValues(index + listIndex) = NetPositionList.GetValueOfObjectAt(currentObject, i)
                                 listIndex += 1
                             End If
-                            If ListNetPosition.Columns.Item(i).Text.ToUpper = General.StrikeColumnName.ToUpper Then
+                            If NetPositionList.Columns.Item(i).Text.ToUpper = General.StrikeColumnName.ToUpper Then
                                 dataKeys(index + listIndex) = General.strike & index
-                                dataValues(index + listIndex) = ListNetPosition.GetValueOfObjectAt(currentObject, i)
+                                dataValues(index + listIndex) = NetPositionList.GetValueOfObjectAt(currentObject, i)
                                 listIndex += 1
                             End If
                         End If
@@ -243,9 +243,9 @@ Partial Public Class frmListNetPosition
 
         Try
             ' With no items at all nothing is shown and nothing is sent.
-            If ListNetPosition.GetItemCount > 0 Then
-                If ListNetPosition.GetItemAt(0, 0) <> General.emptyString Then
-                    If ListNetPosition.CheckedObjects.Count = 0 Then
+            If NetPositionList.GetItemCount > 0 Then
+                If NetPositionList.GetItemAt(0, 0) <> General.emptyString Then
+                    If NetPositionList.CheckedObjects.Count = 0 Then
                         g_maps.DisplayMessage(Me, rm.GetString(MsgType_Active.SelectPositionModify), Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Exit Sub
                     End If
@@ -254,15 +254,15 @@ Partial Public Class frmListNetPosition
                     Exit Sub
                 End If
 
-                If ListNetPosition.CheckedObjects.Count > 1 Then
+                If NetPositionList.CheckedObjects.Count > 1 Then
                     g_maps.DisplayMessage(Me, rm.GetString(MsgType_Active.SelectOnlyOnePositionPartialExit), g_strApplicationPath, Text, MessageBoxIcon.Exclamation)
                     Exit Sub
                 End If
 
                 ' Exactly one position is checked by now, so 1 * 7 + 5 gives slots 0-12. The 7
                 ' field columns, modifiedQuantity, positionType and 3 trailers need 12 of them.
-                Dim dataKeys(ListNetPosition.CheckedObjects.Count * 7 + 5) As String
-                Dim dataValues(ListNetPosition.CheckedObjects.Count * 7 + 5) As String
+                Dim dataKeys(NetPositionList.CheckedObjects.Count * 7 + 5) As String
+                Dim dataValues(NetPositionList.CheckedObjects.Count * 7 + 5) As String
                 Dim listIndex As Integer = 0
 
                 If Renmerioglobal.m_blnSquareOffConfirmation = False AndAlso g_maps.DisplayMessage(Me, rm.GetString(MsgType_Active.PositionListModifyOrderConfirmation), g_strApplicationPath, Text, MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> Windows.Forms.DialogResult.Yes Then
@@ -271,10 +271,10 @@ Partial Public Class frmListNetPosition
 
                 index = 0
                 Dim listIndexForQuantity As Integer = -1
-                index = ListNetPosition.CheckedIndices.Item(0)
-                listIndexForQuantity = ListNetPosition.GetColumnIndex(General.NetPositionColumnName)
+                index = NetPositionList.CheckedIndices.Item(0)
+                listIndexForQuantity = NetPositionList.GetColumnIndex(General.NetPositionColumnName)
                 If listIndexForQuantity <> -1 Then
-                    Dim NetPositionValue As String = ListNetPosition.GetItemAt(index, listIndexForQuantity)
+                    Dim NetPositionValue As String = NetPositionList.GetItemAt(index, listIndexForQuantity)
                     ' A flat position exits silently, with no message and no request.
                     If CInt(NetPositionValue.Trim) = 0 Then Exit Sub
                     Dim objEntertheQuantity As New frmPartialSquareOffQtyForm(CInt(NetPositionValue))
@@ -294,12 +294,12 @@ Partial Public Class frmListNetPosition
                         m_iPartialSquareOffQty = m_iPartialSquareOffQty * -1
                     End If
 
-                    Dim currentObject As Object = ListNetPosition.GetModelObject(index)
+                    Dim currentObject As Object = NetPositionList.GetModelObject(index)
                     ' Index is reset so slots start at 0. The key suffix is always 0 because only
                     ' one position is sent.
                     index = 0
                     EnableControls(False)
-                    With ListNetPosition
+                    With NetPositionList
                         Dim positionValue As String = .GetValueOfObjectAt(currentObject, 0)
                         ' If the first column is not positive, no position fields are added, but
                         ' the request still goes out with a count of 0.

@@ -48,7 +48,7 @@ Partial Public Class frmListNetPosition_TradeWise
 
 #Region "Filters"
     Public Sub RefreshControls()
-        MyBase.FilterControl.RefreshControls()
+        uc_SearchControl.RefreshControls()
     End Sub
 
     ''' <summary>
@@ -456,7 +456,7 @@ Partial Public Class frmListNetPosition_TradeWise
             ' mblnisSelected is True only when saved criteria are on and at least one of exchange,
             ' segment or market holds a value other than All or empty.
             If orbxNest.IsSaveSearchCriteria = True Then
-                If (MyBase.FilterControl.selectedExchange = STR_ALL_EXCHANGE OrElse MyBase.FilterControl.selectedExchange = STR_EMPTY) AndAlso (MyBase.FilterControl.selectedSegment = STR_ALL_SEGMENT OrElse MyBase.FilterControl.selectedSegment = STR_EMPTY) AndAlso (MyBase.FilterControl.selectedMarket = STR_ALL_MARKET OrElse MyBase.FilterControl.selectedMarket = STR_EMPTY) Then
+                If (uc_SearchControl.selectedExchange = STR_ALL_EXCHANGE OrElse uc_SearchControl.selectedExchange = STR_EMPTY) AndAlso (uc_SearchControl.selectedSegment = STR_ALL_SEGMENT OrElse uc_SearchControl.selectedSegment = STR_EMPTY) AndAlso (uc_SearchControl.selectedMarket = STR_ALL_MARKET OrElse uc_SearchControl.selectedMarket = STR_EMPTY) Then
                     mblnisSelected = False
                 Else
                     mblnisSelected = True
@@ -471,48 +471,48 @@ Partial Public Class frmListNetPosition_TradeWise
             Else
 
                 If pstrExchangeId = DEFAULT_ZERO Then
-                    MyBase.FilterControl.selectedExchange = STR_ALL_EXCHANGE
+                    uc_SearchControl.selectedExchange = STR_ALL_EXCHANGE
                 Else
-                    MyBase.FilterControl.selectedExchange = orbxNest.UtilityEMS.GetExchangeString(pstrExchangeId)
+                    uc_SearchControl.selectedExchange = orbxNest.UtilityEMS.GetExchangeString(pstrExchangeId)
                 End If
                 If pstrMarketId = DEFAULT_ZERO Then
-                    MyBase.FilterControl.selectedMarket = STR_ALL_MARKET
+                    uc_SearchControl.selectedMarket = STR_ALL_MARKET
                 Else
-                    MyBase.FilterControl.selectedMarket = orbxNest.UtilityEMS.GetMarketString(pstrMarketId)
+                    uc_SearchControl.selectedMarket = orbxNest.UtilityEMS.GetMarketString(pstrMarketId)
                 End If
                 If pstrSegmentId = DEFAULT_ZERO Then
-                    MyBase.FilterControl.selectedSegment = STR_ALL_SEGMENT
+                    uc_SearchControl.selectedSegment = STR_ALL_SEGMENT
                 Else
-                    MyBase.FilterControl.selectedSegment = orbxNest.UtilityEMS.GetSegmentString(pstrSegmentId)
+                    uc_SearchControl.selectedSegment = orbxNest.UtilityEMS.GetSegmentString(pstrSegmentId)
                 End If
                 If Not pstrStrikePrice Is Nothing AndAlso pstrStrikePrice <> STR_NOCONTRACT AndAlso pstrStrikePrice <> STR_INTEREST_RATE Then
-                    MyBase.FilterControl.SelectedDisplayStrikePrice = pstrStrikePrice
+                    uc_SearchControl.SelectedDisplayStrikePrice = pstrStrikePrice
                 End If
 
-                MyBase.FilterControl.LoginDetails = orbxNest.LoginDetails
+                uc_SearchControl.LoginDetails = orbxNest.LoginDetails
 
 
                 If pstrBackOfficeId Is Nothing OrElse pstrBackOfficeId.Trim.Length = 0 Then
                     pstrBackOfficeId = STR_EMPTY
                 End If
-                MyBase.FilterControl.SelectedAccount = pstrBackOfficeId
+                uc_SearchControl.SelectedAccount = pstrBackOfficeId
                 ' An empty back office id selects the account prefix, if one is set. A non-empty
                 ' id is read back from the filter control, so the calls below use the control's
                 ' value.
                 If pstrBackOfficeId.Trim.Length = 0 Then
                     If BackOffice.AccountPrefix.Trim.Length > 0 Then
-                        MyBase.FilterControl.SelectedAccount = BackOffice.AccountPrefix
+                        uc_SearchControl.SelectedAccount = BackOffice.AccountPrefix
                     End If
 
                 Else
-                    pstrBackOfficeId = MyBase.FilterControl.SelectedAccount
+                    pstrBackOfficeId = uc_SearchControl.SelectedAccount
                 End If
-                MyBase.FilterControl.SelectedSymbol = pstrSymbol
+                uc_SearchControl.SelectedSymbol = pstrSymbol
 
             End If
             ' Any selected login id forces the filter-change path, so the list is cleared and
             ' reloaded even when a script was found.
-            If Not MyBase.FilterControl.SelectedLoginId = STR_EMPTY Then
+            If Not uc_SearchControl.SelectedLoginId = STR_EMPTY Then
                 lblnChangeFilter = True
             End If
             ' Saved criteria with no specific filter only show and repaint the form, and no reload
@@ -528,50 +528,50 @@ Partial Public Class frmListNetPosition_TradeWise
                 ' place.
                 If lobjScript Is Nothing OrElse lblnChangeFilter Then
                     CType(olvNetPosition, VirtualObjectListView).ClearObjects()
-                    MyBase.FilterControl.SelectedDisplayExpiryDate = STR_EMPTY
-                    MyBase.FilterControl.SelectedDisplayStrikePrice = STR_EMPTY
-                    MyBase.FilterControl.SelectedOptionType = STR_EMPTY
+                    uc_SearchControl.SelectedDisplayExpiryDate = STR_EMPTY
+                    uc_SearchControl.SelectedDisplayStrikePrice = STR_EMPTY
+                    uc_SearchControl.SelectedOptionType = STR_EMPTY
                     If pstrExchangeId = DEFAULT_ZERO Then
-                        MyBase.FilterControl.selectedExchange = STR_ALL_EXCHANGE
+                        uc_SearchControl.selectedExchange = STR_ALL_EXCHANGE
                     Else
-                        MyBase.FilterControl.selectedExchange = orbxNest.UtilityEMS.GetExchangeString(pstrExchangeId)
+                        uc_SearchControl.selectedExchange = orbxNest.UtilityEMS.GetExchangeString(pstrExchangeId)
                     End If
                     If pstrMarketId = DEFAULT_ZERO Then
-                        MyBase.FilterControl.selectedMarket = STR_ALL_MARKET
+                        uc_SearchControl.selectedMarket = STR_ALL_MARKET
                     Else
-                        MyBase.FilterControl.selectedMarket = orbxNest.UtilityEMS.GetMarketString(pstrMarketId)
+                        uc_SearchControl.selectedMarket = orbxNest.UtilityEMS.GetMarketString(pstrMarketId)
                     End If
                     If pstrSegmentId = DEFAULT_ZERO Then
-                        MyBase.FilterControl.selectedSegment = STR_ALL_SEGMENT
+                        uc_SearchControl.selectedSegment = STR_ALL_SEGMENT
                     Else
-                        MyBase.FilterControl.selectedSegment = orbxNest.UtilityEMS.GetSegmentString(pstrSegmentId)
+                        uc_SearchControl.selectedSegment = orbxNest.UtilityEMS.GetSegmentString(pstrSegmentId)
                     End If
 
                     If Not pstrStrikePrice Is Nothing AndAlso pstrStrikePrice <> STR_NOCONTRACT AndAlso pstrStrikePrice <> STR_INTEREST_RATE Then
-                        MyBase.FilterControl.SelectedDisplayStrikePrice = pstrStrikePrice
+                        uc_SearchControl.SelectedDisplayStrikePrice = pstrStrikePrice
                     End If
 
                     If pstrBuySellIndicator Is Nothing OrElse pstrBuySellIndicator.Trim.Length = 0 Then
-                        MyBase.FilterControl.SelectedBuySell = DEFAULT_ZERO
+                        uc_SearchControl.SelectedBuySell = DEFAULT_ZERO
                     End If
                     If pstrIntraDay = STR_EMPTY Then
-                        MyBase.FilterControl.SetProduct = STR_ALL_EXCHANGE
+                        uc_SearchControl.SetProduct = STR_ALL_EXCHANGE
                     End If
 
-                    MyBase.FilterControl.LoginDetails = orbxNest.LoginDetails
+                    uc_SearchControl.LoginDetails = orbxNest.LoginDetails
 
 
                     If pstrBackOfficeId Is Nothing OrElse pstrBackOfficeId.Trim.Length = 0 Then
                         pstrBackOfficeId = STR_EMPTY
                     End If
-                    MyBase.FilterControl.SelectedAccount = pstrBackOfficeId
+                    uc_SearchControl.SelectedAccount = pstrBackOfficeId
                     If pstrBackOfficeId.Trim.Length = 0 Then
                         If BackOffice.AccountPrefix.Trim.Length > 0 Then
-                            MyBase.FilterControl.SelectedAccount = BackOffice.AccountPrefix
+                            uc_SearchControl.SelectedAccount = BackOffice.AccountPrefix
                         End If
 
                     Else
-                        pstrBackOfficeId = MyBase.FilterControl.SelectedAccount
+                        pstrBackOfficeId = uc_SearchControl.SelectedAccount
                     End If
                     ' For a spread contract in a market above 1, the token, symbol, series and
                     ' every contract-detail filter are blanked before the reload is requested.
@@ -582,15 +582,15 @@ Partial Public Class frmListNetPosition_TradeWise
                         Me.SetSymbol = STR_EMPTY
                         Me.SetSeries = STR_EMPTY
 
-                        MyBase.FilterControl.SelectedDisplayExpiryDate = STR_EMPTY
-                        MyBase.FilterControl.SelectedDisplayStrikePrice = STR_EMPTY
-                        MyBase.FilterControl.SelectedOptionType = STR_EMPTY
-                        MyBase.FilterControl.SelectedSecurityType = STR_EMPTY
-                        MyBase.FilterControl.SelectedRepoSymbol = STR_EMPTY
-                        MyBase.FilterControl.SelectedSettlementType = STR_EMPTY
-                        MyBase.FilterControl.SelectedRepoType = STR_EMPTY
-                        MyBase.FilterControl.SelectedRepoTenure = STR_EMPTY
-                        MyBase.FilterControl.SelectedMaturityDate = STR_EMPTY
+                        uc_SearchControl.SelectedDisplayExpiryDate = STR_EMPTY
+                        uc_SearchControl.SelectedDisplayStrikePrice = STR_EMPTY
+                        uc_SearchControl.SelectedOptionType = STR_EMPTY
+                        uc_SearchControl.SelectedSecurityType = STR_EMPTY
+                        uc_SearchControl.SelectedRepoSymbol = STR_EMPTY
+                        uc_SearchControl.SelectedSettlementType = STR_EMPTY
+                        uc_SearchControl.SelectedRepoType = STR_EMPTY
+                        uc_SearchControl.SelectedRepoTenure = STR_EMPTY
+                        uc_SearchControl.SelectedMaturityDate = STR_EMPTY
                     Else
                         ' Repo contracts fill the repo filters from the script and move the symbol
                         ' into the repo symbol, leaving the plain symbol filter empty.
@@ -602,13 +602,13 @@ Partial Public Class frmListNetPosition_TradeWise
                                 Dim lobjBsseREPOContract As BSEREPOContract = lobjScript
                                 If Not lobjBsseREPOContract Is Nothing Then
 
-                                    MyBase.FilterControl.SelectedSymbol = STR_EMPTY
-                                    MyBase.FilterControl.SelectedSecurityType = lobjBsseREPOContract.SecurityType
-                                    MyBase.FilterControl.SelectedRepoSymbol = pstrSymbol
-                                    MyBase.FilterControl.SelectedSettlementType = lobjBsseREPOContract.SettlementType
-                                    MyBase.FilterControl.SelectedRepoType = lobjBsseREPOContract.Transferable
-                                    MyBase.FilterControl.SelectedRepoTenure = lobjBsseREPOContract.RepoTenure
-                                    MyBase.FilterControl.SelectedMaturityDate = lobjBsseREPOContract.DisplayMaturityDate
+                                    uc_SearchControl.SelectedSymbol = STR_EMPTY
+                                    uc_SearchControl.SelectedSecurityType = lobjBsseREPOContract.SecurityType
+                                    uc_SearchControl.SelectedRepoSymbol = pstrSymbol
+                                    uc_SearchControl.SelectedSettlementType = lobjBsseREPOContract.SettlementType
+                                    uc_SearchControl.SelectedRepoType = lobjBsseREPOContract.Transferable
+                                    uc_SearchControl.SelectedRepoTenure = lobjBsseREPOContract.RepoTenure
+                                    uc_SearchControl.SelectedMaturityDate = lobjBsseREPOContract.DisplayMaturityDate
                                 End If
                             End If
                         Else
@@ -619,14 +619,14 @@ Partial Public Class frmListNetPosition_TradeWise
                             If pstrExchangeId > 0 AndAlso pstrMarketId > 1 AndAlso pstrToken > 0 Then
                                 Dim lobjContractBase As ContractBase = lobjScript
                                 If Not lobjContractBase Is Nothing Then
-                                    MyBase.FilterControl.SelectedDisplayExpiryDate = lobjContractBase.DisplayExpiryDate
-                                    MyBase.FilterControl.SelectedOptionType = lobjContractBase.OptionType
+                                    uc_SearchControl.SelectedDisplayExpiryDate = lobjContractBase.DisplayExpiryDate
+                                    uc_SearchControl.SelectedOptionType = lobjContractBase.OptionType
                                     ' Strike values equal to STR_NOCONTRACT or STR_INTEREST_RATE
                                     ' are never written into the strike filter.
                                     If lobjContractBase.DisplayStrikePrice <> STR_NOCONTRACT AndAlso lobjContractBase.DisplayStrikePrice <> STR_INTEREST_RATE Then
-                                        MyBase.FilterControl.SelectedDisplayStrikePrice = lobjContractBase.DisplayStrikePrice
+                                        uc_SearchControl.SelectedDisplayStrikePrice = lobjContractBase.DisplayStrikePrice
                                     End If
-                                    MyBase.FilterControl.SelectedInstrumentName = lobjContractBase.InstrumentName
+                                    uc_SearchControl.SelectedInstrumentName = lobjContractBase.InstrumentName
 
                                 Else
                                     Dim lobjScriptInstance As SecurityBase = lobjScript
@@ -643,7 +643,7 @@ Partial Public Class frmListNetPosition_TradeWise
                                     Dim lobjBsescript As SecurityBase = lobjScript
                                     If Not lobjBsescript Is Nothing Then
                                         pstrSeries = lobjBsescript.Series
-                                        MyBase.FilterControl.SelectedSeries = lobjBsescript.Series
+                                        uc_SearchControl.SelectedSeries = lobjBsescript.Series
                                     End If
                                 ElseIf pstrExchangeId = 1 AndAlso pstrMarketId = 1 Then
                                     Dim lobjScriptInstance As SecurityBase = lobjScript
@@ -659,9 +659,9 @@ Partial Public Class frmListNetPosition_TradeWise
                     ' option type in the other call carry security type, repo type, maturity date,
                     ' tenure and settlement type instead.
                     If pstrMarketId = Constants.General.MKT_REPO_VALUE Then
-                        OnClickMenuItemPF(pstrBackOfficeId, pstrExchangeId, pstrMarketId, pstrSegmentId, pstrToken, pstrSymbol, MyBase.FilterControl.SelectedSecurityType, MyBase.FilterControl.SelectedRepoType, MyBase.FilterControl.SelectedMaturityDate, MyBase.FilterControl.SelectedRepoTenure, MyBase.FilterControl.SelectedSettlementType, pstrBuySellIndicator, pstrIntraDay, pstrGroup, pstrBookType, pstrAggregate, pstrStatus, STR_EMPTY)
+                        OnClickMenuItemPF(pstrBackOfficeId, pstrExchangeId, pstrMarketId, pstrSegmentId, pstrToken, pstrSymbol, uc_SearchControl.SelectedSecurityType, uc_SearchControl.SelectedRepoType, uc_SearchControl.SelectedMaturityDate, uc_SearchControl.SelectedRepoTenure, uc_SearchControl.SelectedSettlementType, pstrBuySellIndicator, pstrIntraDay, pstrGroup, pstrBookType, pstrAggregate, pstrStatus, STR_EMPTY)
                     Else
-                        OnClickMenuItemPF(pstrBackOfficeId, pstrExchangeId, pstrMarketId, pstrSegmentId, pstrToken, pstrSymbol, pstrSeries, pstrInstrumentType, MyBase.FilterControl.SelectedDisplayExpiryDate, MyBase.FilterControl.SelectedStrikePrice, MyBase.FilterControl.SelectedOptionType, pstrBuySellIndicator, pstrIntraDay, pstrGroup, pstrBookType, pstrAggregate, pstrStatus, STR_EMPTY)
+                        OnClickMenuItemPF(pstrBackOfficeId, pstrExchangeId, pstrMarketId, pstrSegmentId, pstrToken, pstrSymbol, pstrSeries, pstrInstrumentType, uc_SearchControl.SelectedDisplayExpiryDate, uc_SearchControl.SelectedStrikePrice, uc_SearchControl.SelectedOptionType, pstrBuySellIndicator, pstrIntraDay, pstrGroup, pstrBookType, pstrAggregate, pstrStatus, STR_EMPTY)
 
 
                     End If

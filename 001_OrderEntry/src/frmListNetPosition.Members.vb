@@ -1,0 +1,941 @@
+''' <summary>
+''' Members that the files of frmListNetPosition use and no file declares: the form's list and search
+''' control under the other names its partial files use, and the fields, constants and helpers
+''' that stand nowhere else (texts as placeholders made from each name).
+''' </summary>
+Partial Public Class frmListNetPosition
+
+    ''' <summary>
+    ''' Brings the window forward and lists the positions; the third flag (read from memory) is
+    ''' the trade-wise window's and has no use here.
+    ''' </summary>
+    Public Sub ListNetPositions(Optional ByVal pblnGetValuesFromControl As Boolean = True, Optional ByVal pblnSetPrefix As Boolean = True, Optional ByVal pblnIsGetFromMemory As Boolean = True, Optional ByVal pstrUsID As String = "", Optional ByVal pstrExch As String = "", Optional ByVal pstrToken As String = "", Optional ByVal pobjRecordHelper As RecordSplitter.RecordHelper = Nothing, Optional ByVal pstrData As String = "")
+        Me.DoubleBuffered = True
+        If Me.Visible Then
+            Me.Opacity = 100
+            Me.BringToFront()
+            Me.Activate()
+        End If
+        Me.Invalidate()
+        ListNetPosition(pblnGetValuesFromControl, pblnSetPrefix, pstrUsID, pstrExch, pstrToken, pobjRecordHelper, pstrData)
+    End Sub
+
+    ''' <summary>Lists the positions of the key user|exchange|token.</summary>
+    Private Sub _RepDataToListNetPosition(ByVal pstrKey As String)
+        Dim strParts() As String = (pstrKey & DELIMITER_PIPE & DELIMITER_PIPE).Split(CChar(DELIMITER_PIPE))
+        _RepDataToListNetPosition(strParts(0), strParts(1), strParts(2), Nothing, "")
+    End Sub
+
+    Friend NotInheritable Class ActiveUser
+        Public Const DELIMETER As String = "DELIMETER"
+    End Class
+
+    Friend NotInheritable Class ApplicationConstants
+        Public Const ENCF_AREACODE As String = "ENCF_AREACODE"
+        Public Const ON_NO_SELECTION As String = "ON_NO_SELECTION"
+    End Class
+
+    Private Function BLOCKLISTRESPONSE(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Friend NotInheritable Class BOLTTypes
+        Public Shared BuySell As Object
+        Public Shared ExchangeID As Object
+        Public Shared MarketID As Object
+        Public Shared ScreenID As Object
+    End Class
+
+    Private Function BkUpdatedRow(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Function BkUpdatingRow(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Friend WithEvents CHKBoxA As New GUI.cmpCheckbox
+
+    Friend WithEvents CHKBoxI As New GUI.cmpCheckbox
+
+    Friend WithEvents CHKBoxM As New GUI.cmpCheckbox
+
+    Friend Const COMB_SELECT_ALL_EXCH_TXT As String = "COMB_SELECT_ALL_EXCH_TXT"
+
+    Friend NotInheritable Class CSVFileNameConstants
+        Public Const NETPOSCNFG_FILE As String = "NETPOSCNFG_FILE"
+        Public Const POSCNFC_FILE As String = "POSCNFC_FILE"
+        Public Const POSITIONCNFGFILE_PATH As String = "POSITIONCNFGFILE_PATH"
+    End Class
+
+    Private Function CalculateStats(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Function CalculateTotalLTQ(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Function ChangeSubMenuTextForNetPos(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Function CheckComboStatus(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Function CleanUp(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Function ClearPositionValues(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Friend NotInheritable Class ClsGeneralizedMethods
+        Public Shared Function GetExchangeString(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+
+    Friend NotInheritable Class ClsInternalSocketHelper2
+        Public Shared Function CancelIfExists(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Shared Function SendMessage(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+
+    Friend NotInheritable Class ClsQuotesHash
+        Public Shared Function GetLTPFromHash(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Shared Function GetMktlotFromHash(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Shared Function GetMultiplierFromHash(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+
+    Friend NotInheritable Class ComboCategory
+        Public Shared Text As Object
+    End Class
+
+    Friend NotInheritable Class ComboValues
+        Public Const CONSOLIDATED As String = "CONSOLIDATED"
+    End Class
+
+    Friend NotInheritable Class ConstantsDataView
+        Public Shared InitialPopulationExc As Object
+        Public Shared any As Object
+        Public Shared strException As String
+        Public Shared strInsertIntoOrderBookMDS As String
+    End Class
+
+    Friend NotInheritable Class CurrencyMktLot
+        Public Const DEFAULT_CURRENCY_CONTRACT_SIZE As String = "DEFAULT_CURRENCY_CONTRACT_SIZE"
+    End Class
+
+    Friend Const DELIMITER_PIPE As String = "|"
+
+    Private Function DisableForm(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Friend Const ERROR_IN_CONCURRENT_ARRAY As String = "ERROR_IN_CONCURRENT_ARRAY"
+
+    Private Function EnableControls(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Function EstablishConnection(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Friend NotInheritable Class ExceptionConstants
+        Public Const ENCFARRAYPOS As String = "ENCFARRAYPOS"
+        Public Const ENCFRESTORECOLMN As String = "ENCFRESTORECOLMN"
+        Public Const ENCFRESTOREVALUE As String = "ENCFRESTOREVALUE"
+        Public Const ENCF_BACKFROMCHLD As String = "ENCF_BACKFROMCHLD"
+        Public Const ENCF_ESC_LOGIC As String = "ENCF_ESC_LOGIC"
+        Public Const ENCF_NET_POS As String = "ENCF_NET_POS"
+        Public Const ENCF_SUBSCRBMSG As String = "ENCF_SUBSCRBMSG"
+        Public Const ENCF_XCNFGNC As String = "ENCF_XCNFGNC"
+        Public Const ENCF_XOMMRGN As String = "ENCF_XOMMRGN"
+    End Class
+
+    Friend Const FIELD5 As String = "FIELD5"
+
+    Friend Const FIELD_KEY_FIELD As String = "FIELD_KEY_FIELD"
+
+    Friend Const FIELD_NET_FLAG As String = "FIELD_NET_FLAG"
+
+    Friend Const FIELD_SCRIPT_IDENTIFIER As String = "FIELD_SCRIPT_IDENTIFIER"
+
+    Friend Const FONT_BOLD_TAG As String = "FONT_BOLD_TAG"
+
+    Friend NotInheritable Class FTConstants
+        Public Const ALL As String = "ALL"
+        Public Const ASSET_CLASS As String = "ASSET_CLASS"
+        Public Const ASSET_INSTANCE As String = "ASSET_INSTANCE"
+        Public Const AVG_BUY_PRICE As String = "AVG_BUY_PRICE"
+        Public Const BOS_DATE_TIME As String = "BOS_DATE_TIME"
+        Public Const BOS_NET_PRICE As String = "BOS_NET_PRICE"
+        Public Const BOS_QTY As String = "BOS_QTY"
+        Public Const BUYQTY As String = "BUYQTY"
+        Public Const BUYVALUE As String = "BUYVALUE"
+        Public Const CA_LEVEL As String = "CA_LEVEL"
+        Public Const CMDSEPARATOR As String = "CMDSEPARATOR"
+        Public Const CM_BUY_SELL_IND As String = "CM_BUY_SELL_IND"
+        Public Const CONTRACT_DESCRIPTION As String = "CONTRACT_DESCRIPTION"
+        Public Const CORP_ACT_SEQ_NO As String = "CORP_ACT_SEQ_NO"
+        Public Const DDMMYYYY As String = "DDMMYYYY"
+        Public Const DISCLOSED_QTY As String = "DISCLOSED_QTY"
+        Public Const DOL As String = "DOL"
+        Public Const DUE_EXPIRY As String = "DUE_EXPIRY"
+        Public Const EMPTY_STRING As String = "EMPTY_STRING"
+        Public Const EXDET As String = "EXDET"
+        Public Const EXDET1 As String = "EXDET1"
+        Public Const EXPIRY_DATE As String = "EXPIRY_DATE"
+        Public Const EX_BOTH_VALUE As String = "EX_BOTH_VALUE"
+        Public Const FUTURE_VALUE As String = "FUTURE_VALUE"
+        Public Const GSM As String = "GSM"
+        Public Const GV_BUY_QTY As String = "GV_BUY_QTY"
+        Public Const GV_BUY_VALUE As String = "GV_BUY_VALUE"
+        Public Const GV_NET_QTY As String = "GV_NET_QTY"
+        Public Const GV_SELL_QTY As String = "GV_SELL_QTY"
+        Public Const GV_SELL_VALUE As String = "GV_SELL_VALUE"
+        Public Const INDEXDET As String = "INDEXDET"
+        Public Const INST_TYPE As String = "INST_TYPE"
+        Public Const ISIN As String = "ISIN"
+        Public Const ISIN_DESC As String = "ISIN_DESC"
+        Public Const LAST_UPD_IN_TIME As String = "LAST_UPD_IN_TIME"
+        Public Const LISTNETPOSITION_TRUNCATEERROR As String = "LISTNETPOSITION_TRUNCATEERROR"
+        Public Const LISTNETPOS_REQUESTQUOTE_ERROR As String = "LISTNETPOS_REQUESTQUOTE_ERROR"
+        Public Const LISTNETPOS_REQUESTQUOTE_TOKEN As String = "LISTNETPOS_REQUESTQUOTE_TOKEN"
+        Public Const LISTNETPOS_TRIGGERPLACE_ERROR As String = "LISTNETPOS_TRIGGERPLACE_ERROR"
+        Public Const MTF_BUY_QTY As String = "MTF_BUY_QTY"
+        Public Const MTF_SELL_QTY As String = "MTF_SELL_QTY"
+        Public Const NETBUYQTY As String = "NETBUYQTY"
+        Public Const NETBUYVALUE As String = "NETBUYVALUE"
+        Public Const NETSELLVALUE As String = "NETSELLVALUE"
+        Public Const NETTRDVALUE As String = "NETTRDVALUE"
+        Public Const NET_PRICE As String = "NET_PRICE"
+        Public Const NOOFBUYORDERS As String = "NOOFBUYORDERS"
+        Public Const NOOFBUYTRADES As String = "NOOFBUYTRADES"
+        Public Const NOOFSELLORDERS As String = "NOOFSELLORDERS"
+        Public Const NOOFSELLTRADES As String = "NOOFSELLTRADES"
+        Public Const NSE_EQ As String = "NSE_EQ"
+        Public Const NUM_OPTION_VALUE As String = "NUM_OPTION_VALUE"
+        Public Const OPEN_INTEREST As String = "OPEN_INTEREST"
+        Public Const [OPTION] As String = "OPTION"
+        Public Const OPTIONBUYORSELL As String = "OPTIONBUYORSELL"
+        Public Const OPTION_TYPE As String = "OPTION_TYPE"
+        Public Const OPTSTKNAME As String = "OPTSTKNAME"
+        Public Const OPTSTKTYPE As String = "OPTSTKTYPE"
+        Public Const ORIGINAL_BUY_QTY As String = "ORIGINAL_BUY_QTY"
+        Public Const ORIGINAL_QTY As String = "ORIGINAL_QTY"
+        Public Const ORIGINAL_VALUE As String = "ORIGINAL_VALUE"
+        Public Const PERIOD As String = "PERIOD"
+        Public Const PIPE As String = "PIPE"
+        Public Const ROW_HEADER_END As String = "ROW_HEADER_END"
+        Public Const ROW_HEADER_START As String = "ROW_HEADER_START"
+        Public Const ROW_STATUS As String = "ROW_STATUS"
+        Public Const SELLQTY As String = "SELLQTY"
+        Public Const SELLVALUE As String = "SELLVALUE"
+        Public Const SEQ_NO As String = "SEQ_NO"
+        Public Const SHAREDET As String = "SHAREDET"
+        Public Const SHAREDET1 As String = "SHAREDET1"
+        Public Const SLBNO As String = "SLBNO"
+        Public Const STRIKE_PRICE As String = "STRIKE_PRICE"
+        Public Const SYMBOL As String = "SYMBOL"
+        Public Shared So50 As Object
+        Public Const TILD As String = "TILD"
+        Public Const TOKEN_NO As String = "TOKEN_NO"
+        Public Const TRENDET As String = "TRENDET"
+        Public Const TRENDET_VAL As String = "TRENDET_VAL"
+        Public Const T_PLUS_1 As String = "T_PLUS_1"
+        Public Const UNDERLYING As String = "UNDERLYING"
+        Public Const USER_ID As String = "USER_ID"
+        Public Const USR_DEFINED_STRATEGY_ID As String = "USR_DEFINED_STRATEGY_ID"
+        Public Const WEEKLY_EXPIRY As String = "WEEKLY_EXPIRY"
+        Public Const YOO_REF_NO As String = "YOO_REF_NO"
+        Public Const ZERO As String = "ZERO"
+    End Class
+
+    Friend NotInheritable Class FileAndFolderAndDomain
+        Public Const ENCF_FILE_NOT_FOUND As String = "ENCF_FILE_NOT_FOUND"
+    End Class
+
+    Friend FnClFNb As Object
+
+    Friend NotInheritable Class GUIMsgStr
+        Public Const NO4SCRNCFG As String = "NO4SCRNCFG"
+        Public Const SBSCRBMSG As String = "SBSCRBMSG"
+        Public Const SELSTOCK As String = "SELSTOCK"
+    End Class
+
+    Friend NotInheritable Class GenericConstants
+        Public Shared EXCHANGE As Object
+        Public Const KEYDELIMITER As String = "KEYDELIMITER"
+        Public Const MSGDELIMITER As String = "MSGDELIMITER"
+        Public Shared SCRIP As Object
+        Public Const STRINGDELIMITER As String = "STRINGDELIMITER"
+    End Class
+
+    ''' <summary>The form's list, under the name this code calls.</summary>
+    Private Function GetActiveList() As InheritedList.InheritedVirtualListfast
+        Return NetPositionList
+    End Function
+
+    Friend NotInheritable Class GetCombobox
+        Public Shared SelectedIndex As Object
+        Public Shared Text As Object
+    End Class
+
+    ''' <summary>The form's search control, under the name this code calls.</summary>
+    Private Function GetCurrentContext() As SearchControl.SearchControl
+        Return spActivateColorConfig
+    End Function
+
+    Private Function GetCustomResourceString(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    ''' <summary>The form's list, under the name this code calls.</summary>
+    Private Function GetListControl() As InheritedList.InheritedVirtualListfast
+        Return NetPositionList
+    End Function
+
+    ''' <summary>The form's list, under the name this code calls.</summary>
+    Private Function GetListView() As InheritedList.InheritedVirtualListfast
+        Return NetPositionList
+    End Function
+
+    Friend GetPositionINRBalanceBroughtForward As Object
+
+    Friend GetPositionUSDBalanceBroughtForward As Object
+
+    Friend GetPositionUSDBalanceCarriedForward As Object
+
+    Private Function GetReports(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Sub GetScreenDatabaseConnection(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Friend NotInheritable Class GlobalConstants
+        Public Shared EmptyString As Object
+        Public Shared FontName As Object
+        Public Shared FormNameNetPosition As Object
+        Public Shared FormNetPositionName As Object
+    End Class
+
+    Friend NotInheritable Class GlobalVariables
+        Public Shared gblnTruncatePrices As Boolean
+        Public Shared gintPriceDecimalPlaces As Integer
+        Public Shared objCommonFunctions As Object
+    End Class
+
+    Private Function HandleMarketMessage(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Friend Const INSTRUMENT_NAME_FIELD As String = "INSTRUMENT_NAME_FIELD"
+
+    Friend IsFinalNetgetactivate As Boolean
+
+    Friend KeyMapObject As Object
+
+    Friend NotInheritable Class LineLevelDelimiters
+        Public Const LOGIN_DELIMETER As String = "LOGIN_DELIMETER"
+        Public Const TRADE_ROW_DELIMETER As String = "TRADE_ROW_DELIMETER"
+        Public Const USER_DELIMETER As String = "USER_DELIMETER"
+    End Class
+
+    ''' <summary>The form's search control, under the name this code uses.</summary>
+    Private ReadOnly Property ListNetPositionOCXMW1 As SearchControl.SearchControl
+        Get
+            Return spActivateColorConfig
+        End Get
+    End Property
+
+
+    Private Sub ListView_ItemsChanged(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Private Function MainWinForm_MouseEnter(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Friend NotInheritable Class MathFunctions
+        Public Shared AsNumber As Object
+    End Class
+
+    Private Function Me_LostFocus(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Friend NotInheritable Class MessageCodes
+        Public Const NCF_SCRIP_SUBSCRIPTION_REQUEST As String = "NCF_SCRIP_SUBSCRIPTION_REQUEST"
+        Public Const QUERY_NP_SCRIP_REQ As String = "QUERY_NP_SCRIP_REQ"
+    End Class
+
+    Friend NotInheritable Class MessageType
+        Public Shared AtmQuery As Object
+        Public Shared Delivery As Object
+        Public Shared Intraday As Object
+        Public Shared ModifyPartialOrder As Object
+        Public Shared SquareOffPositions As Object
+    End Class
+
+    Friend NotInheritable Class MsgType_Active
+        Public Shared ColumnNameNetQty As Object
+        Public Shared Intraday As Object
+        Public Shared PositionListEmpty As Object
+        Public Shared PositionListEmptyForPartialExit As Object
+        Public Shared PositionListModifyOrderConfirmation As Object
+        Public Shared PositionListSquareOffConfirmation As Object
+        Public Shared ProductTypeColumnName As Object
+        Public Shared SelectOnlyOnePositionPartialExit As Object
+        Public Shared SelectPositionModify As Object
+        Public Shared SquareOffOrder As Object
+        Public Shared TradingSymbolHeader As Object
+        Public Shared msgPositionModifyEmptyList As Object
+        Public Shared msgPositionModifyOrder As Object
+        Public Shared requestKey As Object
+    End Class
+
+    Friend NotInheritable Class MyLoginConfiguration
+        Public Shared LoginKeyValue As Object
+    End Class
+
+    Friend NotInheritable Class MyUserConfiguration
+        Public Shared UserId As Object
+    End Class
+
+    Friend NotInheritable Class NCFCommonConstants
+        Public Const AGGR_AVG As String = "AGGR_AVG"
+        Public Const AMOUNTTI As String = "AMOUNTTI"
+        Public Const AVG_BUY As String = "AVG_BUY"
+        Public Const AVG_SELL As String = "AVG_SELL"
+        Public Const CHANGE As String = "CHANGE"
+        Public Shared CHANGEInOUT As Object
+        Public Const CLOSERANK As String = "CLOSERANK"
+        Public Shared ENCF_SELCTD As Object
+        Public Const EXCH As String = "EXCH"
+        Public Const NETPOSITION As String = "NETPOSITION"
+        Public Const NET_AMT As String = "NET_AMT"
+        Public Shared NET_AMTav As Object
+        Public Shared NET_QTY As Object
+        Public Const NET_VALUE As String = "NET_VALUE"
+        Public Const NET_VALUE_CHANGE As String = "NET_VALUE_CHANGE"
+        Public Shared OPENPOS As Object
+        Public Const OPT_TYPE As String = "OPT_TYPE"
+        Public Const PRODUCTTYPE As String = "PRODUCTTYPE"
+        Public Const QTY As String = "QTY"
+        Public Shared SEGMENT As Object
+        Public Const SEGMENT2 As String = "SEGMENT2"
+        Public Const STRIKE_PRICE As String = "STRIKE_PRICE"
+        Public Shared SYMBOL As Object
+        Public Shared TOKEN As Object
+        Public Const TRANDATE As String = "TRANDATE"
+        Public Shared TRAN_DATE As Object
+    End Class
+
+    Friend Const NORMAL_FONT_TAG As String = "NORMAL_FONT_TAG"
+
+    Friend Const NOT_APPLICABLE_NUMBER As String = "NOT_APPLICABLE_NUMBER"
+
+    Friend Const NOT_APPLICABLE_STRING As String = "NOT_APPLICABLE_STRING"
+
+    Friend Const NOT_APPLICABLE_STRING_UPPER As String = "NOT_APPLICABLE_STRING_UPPER"
+
+    Friend Const OPEN_ORDERMODE_AOO As String = "OPEN_ORDERMODE_AOO"
+
+    Friend Const OPEN_ORDERMODE_AVO As String = "OPEN_ORDERMODE_AVO"
+
+    Friend Const OPEN_ORDERMODE_NVO As String = "OPEN_ORDERMODE_NVO"
+
+    Friend Const OPEN_ORDER_TYPE_FIELD As String = "OPEN_ORDER_TYPE_FIELD"
+
+    Friend Const ORDER_QUOTE As String = "ORDER_QUOTE"
+
+    Friend Const PKT_DELIM As String = "PKT_DELIM"
+
+    Friend NotInheritable Class QueryReply
+        Public Const OUTLOOK As String = "OUTLOOK"
+        Public Shared Function QueryStringsFromResourceManager(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Const STRING_EMPTY As String = "STRING_EMPTY"
+    End Class
+
+    Friend NotInheritable Class QueueTables
+        Public Shared tempTrade1 As Object
+    End Class
+
+    Friend Const REQUEST_SPECIFIC As String = "REQUEST_SPECIFIC"
+
+    Friend Const ROW_SUBTYPE_IDENTIFIER As String = "ROW_SUBTYPE_IDENTIFIER"
+
+    Friend Const ROW_TYPE_IDENTIFIER As String = "ROW_TYPE_IDENTIFIER"
+
+    Private Sub RefreshForm(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Private Function RefreshNetPositions(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Friend NotInheritable Class Renmerioglobal
+        Public Shared ProcessAutoLogout As Object
+        Public Shared ServerRunTilEODSession As Object
+        Public Shared g_bIsDesktopMode As Boolean
+        Public Shared g_bSendViaOrderServer As Boolean
+        Public Shared g_blnEnableEvents As Object
+        Public Shared g_blnSessionLogout As Object
+        Public Shared g_clsObjExchDef As Object
+        Public Shared g_fmActiveForms As Object
+        Public Shared g_mainWindow As Object
+        Public Shared g_maps As Object
+        Public Shared m_blnSquareOffConfirmation As Object
+    End Class
+
+    Private Function ResetParameters(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Function ResetPositionParameters(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Friend NotInheritable Class RowLevelDelimiters
+        Public Const COMMA_TOKEN As String = "COMMA_TOKEN"
+        Public Const COMMA_VALUE As String = "COMMA_VALUE"
+        Public Const DOUBLEDOT As String = "DOUBLEDOT"
+        Public Const NEW_PL_DELIMETER As String = "NEW_PL_DELIMETER"
+        Public Const NEW_TOTAL_DELIMETER As String = "NEW_TOTAL_DELIMETER"
+        Public Const OLD_PL_DELIMETER As String = "OLD_PL_DELIMETER"
+        Public Const OLD_TOTAL_DELIMETER As String = "OLD_TOTAL_DELIMETER"
+        Public Const UPDATED_TOTAL_DELIMETER As String = "UPDATED_TOTAL_DELIMETER"
+    End Class
+
+    Friend Const STRIKE_PRICE_EMPTY As String = "STRIKE_PRICE_EMPTY"
+
+    Friend Const STRIKE_PRICE_NOT_APPLICABLE As String = "STRIKE_PRICE_NOT_APPLICABLE"
+
+    Friend ScreenId As Object
+
+    Private Function SetButtonStatus(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Function SetNewNetMTMPL(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Friend NotInheritable Class SharedFunctions
+        Public Shared DefaultForms As Object
+        Public Const ENCF_ESC_ACTIVE As String = "ENCF_ESC_ACTIVE"
+        Public Const ENCF_FILTER_START_TIME As String = "ENCF_FILTER_START_TIME"
+        Public Const ENCF_WIN_FLAG As String = "ENCF_WIN_FLAG"
+        Public Const ENCF_WIN_FLASH As String = "ENCF_WIN_FLASH"
+        Public Shared Is2ndLvlActive As Boolean
+        Public Shared IsCommodity As Boolean
+        Public Shared IsMultiLogin As Boolean
+        Public Shared PriceTouchLine As Object
+        Public Const SENDMULTIVIEW_FLAG As String = "SENDMULTIVIEW_FLAG"
+        Public Const SET_ACTIVE_FORM_FLAG As String = "SET_ACTIVE_FORM_FLAG"
+        Public Const SET_EXCH_ON_SCREEN As String = "SET_EXCH_ON_SCREEN"
+        Public Const SMARTFX_TITLE As String = "SMARTFX_TITLE"
+        Public Shared SelectedArea As Object
+        Public Shared Function SendMultiQuery(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Shared Function SendSingleQuery(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Shared Function Set2ndLevelFocus(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Shared Function SetFocusOnExchange(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Shared Function SetFocusOnHandle(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Shared Function ShowF5Msg(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Shared Function ShowSmartFXMsgBox(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Shared SmartFrm As Object
+        Public Shared UserConfiguration As Object
+        Public Const VIEW_NCF_LIST As String = "VIEW_NCF_LIST"
+    End Class
+
+    Friend NotInheritable Class TextValues
+        Public Shared Function GetCurrentProduct(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Shared Function GetCurrentProductName(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Shared Function GetDefaultRate(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Shared Function GetGeneralLogDetails(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Shared Function GetLotSize(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Shared Function GetSelectedProduct(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+
+    Friend WithEvents TmrRvrsOrdr As New System.Windows.Forms.Timer
+
+    Friend NotInheritable Class TransactionType
+        Public Shared verifyBasketStatus As Object
+    End Class
+
+    Friend Const USER_ID_FIELD As String = "USER_ID_FIELD"
+
+    Private Function UpdateHashTable(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Friend NotInheritable Class UserInfo
+        Public Shared UserId As Object
+    End Class
+
+    Friend UserMessage As Object
+
+    Friend NotInheritable Class UserPrefValue
+        Public Shared SelectDay As Object
+    End Class
+
+    Private Sub VstlListNetPosition_ColumnResizePositionComplete(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Private Sub _ItemChanged(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Friend NotInheritable Class _appLocalDBHandler
+        Public Shared Function addDataIntoNetPosInsertQue(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Shared Function insertDataIntoTables(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+
+    Private Function _checkEndofFirstTime(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Friend _currentSymbol As Object
+
+    Private Function _getHeaderData(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Function _processReply(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Function _setControlData(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Friend adversitySign As Object
+
+    Friend adversitycompare As Object
+
+    Friend adversityend As Object
+
+    Friend adversityparameter As Object
+
+    Friend adversitypercentage As Object
+
+    Friend adversitystar As Object
+
+    Friend adversitystarend As Object
+
+    Friend adversitysuffix As Object
+
+    Friend blnNetPositionActivated As Boolean
+
+    Friend blnViewModeDisableflag As Boolean
+
+    Friend blnfitColumnAll As Object
+
+    Friend blnfitHeaderAll As Object
+
+    Friend WithEvents btnBACK As New GUI.cmpButton
+
+    Friend WithEvents btnFETCHLIMIT As New GUI.cmpButton
+
+    Friend WithEvents btnGroup As New GUI.cmpButton
+
+    Friend WithEvents btnLookup As New GUI.cmpButton
+
+    Friend WithEvents btnProperty As New GUI.cmpButton
+
+    Friend WithEvents btnREVERSEORDER As New GUI.cmpButton
+
+    Friend WithEvents btnSQUAREOFF As New GUI.cmpButton
+
+    Friend WithEvents btnSendTolinks As New GUI.cmpButton
+
+
+    Friend WithEvents btnSummary As New GUI.cmpButton
+
+    Friend WithEvents btnVIEW_LIST As New GUI.cmpButton
+
+    Friend WithEvents chckNetNonZeroBalance As New GUI.cmpCheckbox
+
+    Friend WithEvents chckNetNonZeroQty As New GUI.cmpCheckbox
+
+    Friend WithEvents chkNetNonZeroAmount As New GUI.cmpCheckbox
+
+    Friend WithEvents cmbBXENCFSELECTLISTPOS As New GUI.cmpCombobox
+
+    Friend WithEvents cmbExch As New GUI.cmpCombobox
+
+    Friend WithEvents cmbxViewBy As New GUI.cmpCombobox
+
+    ''' <summary>The form's search control, under the name this code uses.</summary>
+    Private ReadOnly Property cmpMarketSegmentExchangeSymbol As SearchControl.SearchControl
+        Get
+            Return spActivateColorConfig
+        End Get
+    End Property
+
+    ''' <summary>The form's search control, under the name this code uses.</summary>
+    Private ReadOnly Property ctlBackOfficeId As SearchControl.SearchControl
+        Get
+            Return spActivateColorConfig
+        End Get
+    End Property
+
+    Friend defaultStr As Object
+
+    Friend failure As Object
+
+    Friend flgFromColumnResize As Boolean
+
+    Friend flgFromExpand As Boolean
+
+    Friend flgFromGlobal As Boolean
+
+    Friend g_hashTable As Object
+
+    Friend g_is2rateInNSE As Boolean
+
+    Friend g_isBreakevenonly As Boolean
+
+    Friend g_isCurrency As Boolean
+
+    Friend g_isNetPosition As Boolean
+
+    Friend g_maps As Object
+
+    Friend g_strApplicationPath As String
+
+    Friend globalsub As Object
+
+    Private Function init(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Friend isAdministratorUser As Boolean
+
+    Friend isBackOfficeUser As Boolean
+
+    Friend isMarginAllowed As Boolean
+
+    Friend isMarginAuthorized As Boolean
+
+    Friend isServerSDBSPersisted As Boolean
+
+    ''' <summary>The form's list, under the name this code uses.</summary>
+    Private ReadOnly Property ljvPositionBook As InheritedList.InheritedVirtualListfast
+        Get
+            Return NetPositionList
+        End Get
+    End Property
+
+    Friend loading As Object
+
+    ''' <summary>The form's list, under the name this code uses.</summary>
+    Private ReadOnly Property lstVIEWLIST As InheritedList.InheritedVirtualListfast
+        Get
+            Return NetPositionList
+        End Get
+    End Property
+
+    ''' <summary>The form's list, under the name this code uses.</summary>
+    Private ReadOnly Property lstWatch As InheritedList.InheritedVirtualListfast
+        Get
+            Return NetPositionList
+        End Get
+    End Property
+
+    ''' <summary>The form's search control, under the name this code uses.</summary>
+    Private ReadOnly Property m_objPositionVM As SearchControl.SearchControl
+        Get
+            Return spActivateColorConfig
+        End Get
+    End Property
+
+    Friend m_timerSymRefresh As Object
+
+    Friend mdblBuy_Excercise_Amount As Double
+
+    Friend mdblClosingPrice As Double
+
+    Friend mdblCurrentNetPrice As Double
+
+    Friend mdblIntraDayProfit As Double
+
+    Friend mdblNetAmount As Double
+
+    Friend mdblNetQtyBuyPrice As Double
+
+    Friend mdblNetQtySellPrice As Double
+
+    Friend mdblRealisedProfitLoss As Double
+
+    Friend mdblSellPrice As Double
+
+    Friend mdblSell_Excercise_Amount As Double
+
+    Friend mdblTotal_Sell_Amount As Double
+
+    Friend mintBuyOrSell As Integer
+
+    Friend mintBuy_Excercise_Qty As Integer
+
+    Friend mintNetQty As Integer
+
+    Friend mintSell_Excercise_Qty As Integer
+
+    Friend mintTotalNetQty As Integer
+
+    Friend mintTotal_SD_Net_Amount As Integer
+
+    Friend mintTotal_SD_Net_Qty As Integer
+
+    Friend mlngExchangeRate As Long
+
+    Friend moCarryForwardData As Object
+
+    Friend modGlobal As Object
+
+    Friend mstrBuyorSell As String
+
+    Friend mstrExchangeCode As String
+
+    Friend mstrMarketType As String
+
+    Friend mstrOrderBookType As String
+
+    Friend mstrPriceUnit As String
+
+    Friend mstrSegmentfromExchange As String
+
+    Friend mstrSymbolToken As String
+
+    Friend mstrTraderAccountNo As String
+
+    ''' <summary>The form's list, under the name this code uses.</summary>
+    Private ReadOnly Property objOVL_GrdListNetPosition As InheritedList.InheritedVirtualListfast
+        Get
+            Return NetPositionList
+        End Get
+    End Property
+
+    Friend objScriptMaster As Object
+
+    Friend objUserBean As Object
+
+    ''' <summary>The form's list, under the name this code uses.</summary>
+    Private ReadOnly Property olvListNetPosition As InheritedList.InheritedVirtualListfast
+        Get
+            Return NetPositionList
+        End Get
+    End Property
+
+    Friend WithEvents pnlViewBy As New GUI.cmpPanel
+
+    Friend rm As Object
+
+    Friend scriptConn As Object
+
+    Friend star As Object
+
+    Friend strApplicationName As String
+
+    Friend strInsertIntoOrderBookMDS As String
+
+    Friend strNewRecord As String
+
+    Friend WithEvents tsslNetMTMPL As New System.Windows.Forms.ToolStripStatusLabel
+
+    Friend utilitiesModule As Object
+
+    Friend value_EXCHANGE_EMPTY As Object
+
+    ''' <summary>The form's list, under the name this code uses.</summary>
+    Private ReadOnly Property vstlListNetPosition As InheritedList.InheritedVirtualListfast
+        Get
+            Return NetPositionList
+        End Get
+    End Property
+
+    Private Function 퀐(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Function 퀭(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    ''' <summary>The form's list, under the name this code calls.</summary>
+    Private Function 퀯() As InheritedList.InheritedVirtualListfast
+        Return NetPositionList
+    End Function
+
+    Private Function 퀲(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Function 퀵(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Function 큃(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Function 큕(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Function 큲(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Function 큺(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+End Class

@@ -1,0 +1,552 @@
+''' <summary>
+''' Members that the files of frmListNetPosition_TradeWise use and no file declares: the form's list and search
+''' control under the other names its partial files use, and the fields, constants and helpers
+''' that stand nowhere else (texts as placeholders made from each name).
+''' </summary>
+Partial Public Class frmListNetPosition_TradeWise
+
+    ''' <summary>Lists the positions of the key user^exchange^token.</summary>
+    Private Sub ProcessListNetPositionsData(ByVal pstrKey As String)
+        Dim strParts() As String = (pstrKey & "^^").Split("^"c)
+        ProcessListNetPositionsData(strParts(0), strParts(1), strParts(2), Nothing, "")
+    End Sub
+
+    Friend Const APPLICATION_PATH As String = "APPLICATION_PATH"
+
+    Friend NotInheritable Class All_GUI_Operations
+        Public Shared Function ShowSysMenu(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+
+    Private Function AppendAllOptionInCombos(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Friend NotInheritable Class ApplicationFactory
+        Public Shared Instance As Object
+    End Class
+
+    Private Function AssignControlValues(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Friend Const BEP As String = "BEP"
+
+    Friend BOLTMode As Object
+
+    Friend Const BP_INSTR_DELIMITER1 As String = "BP_INSTR_DELIMITER1"
+
+    Friend Const BP_INSTR_DELIMITER1_NC As String = "BP_INSTR_DELIMITER1_NC"
+
+    Friend Const BUY As String = "BUY"
+
+    Friend Const CARIBUS As String = "CARIBUS"
+
+    Friend Const CASH_MARGIN_DIFF_FILE As String = "CASH_MARGIN_DIFF_FILE"
+
+    Friend Const CASH_MARGIN_ONE_FILE As String = "CASH_MARGIN_ONE_FILE"
+
+    Private Function CDouble(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Friend NotInheritable Class COMMON_CONSTANTS
+        Public Shared ExchCurrencyDecimalPositions As Object
+        Public Shared ThousandSeparator As Object
+        Public Shared TruncateDecimalAppSetting As Object
+    End Class
+
+    Friend Const COMM_OPTION_SEGMENT As String = "COMM_OPTION_SEGMENT"
+
+    Private Sub CalcIncomingTick(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Private Function CalculateMTM(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Function CheckFilterChanging(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Function CheckFinalData(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Function CkeckOn(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Function Clear(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Friend ComboText As Object
+
+    Friend NotInheritable Class ConfigurationConstants
+        Public Const ENABLE_FUTURES_CONTRACT_NETPOS As String = "ENABLE_FUTURES_CONTRACT_NETPOS"
+    End Class
+
+    Private Function CreateSingleRequest(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Friend NotInheritable Class CurrentUserInfo
+        Public Shared UserId As Object
+    End Class
+
+    Friend Const DEFAULT_ZERO As String = "DEFAULT_ZERO"
+
+    Friend Const ENTITLEMENT_MARKET_LEVEL As String = "ENTITLEMENT_MARKET_LEVEL"
+
+    Private Function EnableControls(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Function ExtractFinalLastTradeDamageData(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Function ExtractFinalListData(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Friend Const FIELD_ASIYMBOL As String = "FIELD_ASIYMBOL"
+
+    Friend Const FIELD_BOOKTYPE As String = "FIELD_BOOKTYPE"
+
+    Friend Const FIELD_BUYCARRYFWDQTY As String = "FIELD_BUYCARRYFWDQTY"
+
+    Friend Const FIELD_PRODUCTID As String = "FIELD_PRODUCTID"
+
+    Friend Const FIELD_PRODUCTIDFUT As String = "FIELD_PRODUCTIDFUT"
+
+    Friend Const FIELD_SELLCARRYFWDQTY As String = "FIELD_SELLCARRYFWDQTY"
+
+    Friend Const FIELD_SYMBOL As String = "FIELD_SYMBOL"
+
+    Friend Const FIELD_XWSCRIP As String = "FIELD_XWSCRIP"
+
+    Friend Const FORMNAME_THREADNAME As String = "FORMNAME_THREADNAME"
+
+    Friend Const FS As String = "FS"
+
+    ''' <summary>The form's list, under the name this code uses.</summary>
+    Private ReadOnly Property FastUltraWebListView As InheritedList.InheritedVirtualListfast
+        Get
+            Return lstNetPosition
+        End Get
+    End Property
+
+    Private Function FillList(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Sub GetDatabaseConnectionEventHandler(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Private Function GetExchangeId(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Function GetExchangeString(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    ''' <summary>The form's list, under the name this code calls.</summary>
+    Private Function GetListControl() As InheritedList.InheritedVirtualListfast
+        Return lstNetPosition
+    End Function
+
+    ''' <summary>The form's list, under the name this code calls.</summary>
+    Private Function GetListView() As InheritedList.InheritedVirtualListfast
+        Return lstNetPosition
+    End Function
+
+    Private Function GetMarketIDBasedOnSegmentNInstrumentName(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Function GetMarketString(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Function GetMemoryData(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Function GetSegmentId(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Friend Const IFO_MI_ID As String = "IFO_MI_ID"
+
+    Friend Const IFO_XN_ID As String = "IFO_XN_ID"
+
+    Friend Const IO_SR_BUY_BS_ID As String = "IO_SR_BUY_BS_ID"
+
+    Private Function IO_SR_SELL_BS_Name(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Friend IntraDayAll As Object
+
+    Private Function IsFromMemoryStock(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Friend Const KEY_SEPARATOR As String = "KEY_SEPARATOR"
+
+    Friend Const LABELS_CLIENT_NAME As String = "LABELS_CLIENT_NAME"
+
+    Friend Const LABEL_AVERAGE_BOUGHT_PRICE As String = "LABEL_AVERAGE_BOUGHT_PRICE"
+
+    Friend Const LABEL_AVERAGE_COST As String = "LABEL_AVERAGE_COST"
+
+    Friend Const LABEL_AVG_COST_PRICE As String = "LABEL_AVG_COST_PRICE"
+
+    Friend Const LABEL_BALANCE_AMT As String = "LABEL_BALANCE_AMT"
+
+    Friend Const LABEL_BALANCE_QTY As String = "LABEL_BALANCE_QTY"
+
+    Friend Const LABEL_BUYSELL As String = "LABEL_BUYSELL"
+
+    Friend LABEL_Bull As Object
+
+    Friend Const LABEL_CLOSINGRATE As String = "LABEL_CLOSINGRATE"
+
+    Friend Const LABEL_EXCHANGE As String = "LABEL_EXCHANGE"
+
+    Friend Const LABEL_LOT As String = "LABEL_LOT"
+
+    Friend Const LABEL_MARKET As String = "LABEL_MARKET"
+
+    Friend Const LABEL_MTM_NTMCM_AMT As String = "LABEL_MTM_NTMCM_AMT"
+
+    Friend Const LABEL_MTM_NTMCM_AVERAGE_COST_PRICE As String = "LABEL_MTM_NTMCM_AVERAGE_COST_PRICE"
+
+    Friend Const LABEL_MTM_NTMCM_NETAMT As String = "LABEL_MTM_NTMCM_NETAMT"
+
+    Friend Const LABEL_MTM_NTMCM_NETQTY As String = "LABEL_MTM_NTMCM_NETQTY"
+
+    Friend Const LABEL_MTM_NTMCM_QTY As String = "LABEL_MTM_NTMCM_QTY"
+
+    Friend Const LABEL_MTM_NTMCM_SCRIPCODE As String = "LABEL_MTM_NTMCM_SCRIPCODE"
+
+    Friend Const LABEL_NARRATION As String = "LABEL_NARRATION"
+
+    Friend Const LABEL_NETPRICE As String = "LABEL_NETPRICE"
+
+    Friend Const LABEL_NT_AMT As String = "LABEL_NT_AMT"
+
+    Friend Const LABEL_NT_QTY As String = "LABEL_NT_QTY"
+
+    Friend Const LABEL_ORDER_TYPE As String = "LABEL_ORDER_TYPE"
+
+    Friend Const LABEL_PRODUCT_TYPE As String = "LABEL_PRODUCT_TYPE"
+
+    Friend Const LABEL_SELL_NT_AMT As String = "LABEL_SELL_NT_AMT"
+
+    Friend Const LABEL_SELL_NT_QTY As String = "LABEL_SELL_NT_QTY"
+
+    Friend Const LABEL_TMPROFIT As String = "LABEL_TMPROFIT"
+
+    Friend Const LABEL_TRADE_PRICE As String = "LABEL_TRADE_PRICE"
+
+    Friend LastRecordMessageIndicator As Object
+
+    Private Function LoadMessage(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Friend LoginId As Object
+
+    Friend Const MKT_CURRENCY_VALUE As String = Constants.General.MKT_CURRENCY_VALUE
+
+    Friend Const MTM As String = "MTM"
+
+    Friend Const MTM_TOKEN_DELIMITER As String = "MTM_TOKEN_DELIMITER"
+
+    ''' <summary>The main window.</summary>
+    Private ReadOnly Property MainForm As frmMDI
+        Get
+            Return 큕.Globals.MainForm
+        End Get
+    End Property
+
+    Friend NetPosTempName As Object
+
+    Friend NetPositionScriptFilter As Object
+
+    Friend NotAuthorizedMessage As Object
+
+    Friend NotAvailable As Object
+
+    Friend Const OPTION_TYPE_BLANK As String = "OPTION_TYPE_BLANK"
+
+    Friend Const OPTION_TYPE_CA As String = "OPTION_TYPE_CA"
+
+    Private Sub OnRefreshNetPositionBookAfterPartialDownload(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Private Function OrderSummry(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Friend Const PIECOUNT As String = "PIECOUNT"
+
+    Friend Const PRICE_DECIMALS As String = "PRICE_DECIMALS"
+
+    Friend Const PRODUCT_DELIVERY As String = "PRODUCT_DELIVERY"
+
+    Friend Const PRODUCT_INTRADAY As String = "PRODUCT_INTRADAY"
+
+    Friend Const PS As String = "PS"
+
+    Friend Const RECLMT As String = "RECLMT"
+
+    Friend Const RS As String = "RS"
+
+    Friend RecentAll As Object
+
+    Private Function RemoveFormToCollection(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Function ResetListState(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Friend Const SF As String = "SF"
+
+    Friend Const SP As String = "SP"
+
+    Friend Const STR_ALL_EXCHANGE As String = "STR_ALL_EXCHANGE"
+
+    Friend Const STR_ALL_MARKET As String = "STR_ALL_MARKET"
+
+    Friend Const STR_ALL_SEGMENT As String = "STR_ALL_SEGMENT"
+
+    Friend Const STR_BLANK As String = ""
+
+    Friend Const STR_EMPTY As String = ""
+
+    Friend Const STR_INTEREST_RATE As String = "STR_INTEREST_RATE"
+
+    Friend Const STR_NOCONTRACT As String = "STR_NOCONTRACT"
+
+    Friend Const STR_SELECT_CHANGELIST As String = "STR_SELECT_CHANGELIST"
+
+    Friend NotInheritable Class ScriptMasterManager
+        Public Shared Function GetScript(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
+
+    Friend SelectText As Object
+
+    Private Function SendDataToExtractFinalData(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Function SendLastTradeDamageDataToExtractFinalData(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Friend SeriesAll As Object
+
+    Friend SetAlwaysOnTop As Object
+
+    Private Function SetColumns(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Function SetDefaultSettings(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Function SetFormLocationOnCurrentScreen(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Function SetListColumns(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Function SetMtMsInListView(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Function ShowDetailView(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Function ShowRecords(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Friend Const USE_DETACHED_LIST As String = "USE_DETACHED_LIST"
+
+    Private Function UpdateMemoryAndListForAutoRefresh(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Function UpdateTotals(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Friend UserType As Object
+
+    Friend Const ZERO_VALUE As String = "ZERO_VALUE"
+
+    Friend WithEvents btnGo As New GUI.cmpButton
+
+    Friend WithEvents cboIntradayFilter As New GUI.cmpCombobox
+
+    Private Function clearLabels(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Function clearRecordStoredInDbList(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Friend clsOrderWindowConstants As Object
+
+    Friend eMemory As Object
+
+    Friend gblnAssignedBranchesOption As Boolean
+
+    ''' <summary>The login details of the session.</summary>
+    Private ReadOnly Property gobjLoginDetails As Utilities.UtilitiesHelper.UtilityLoginDetails
+        Get
+            Return 큕.Globals.gobjLoginDetails
+        End Get
+    End Property
+
+    Private Function listReturned(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Sub lstNetPosition_ColumnResizePositionComplete(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    ''' <summary>The form's list, under the name this code uses.</summary>
+    Private ReadOnly Property lvwStocks As InheritedList.InheritedVirtualListfast
+        Get
+            Return lstNetPosition
+        End Get
+    End Property
+
+    Private Sub lvwStocks_ItemsChanged(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Friend m_obgMessagingFramework As Object
+
+    ''' <summary>The form's search control, under the name this code uses.</summary>
+    Private ReadOnly Property m_objSDK As SearchControl.SearchControl
+        Get
+            Return uc_SearchControl
+        End Get
+    End Property
+
+    Friend modGlobal As Object
+
+    Friend modVariables As Object
+
+    Friend mstrNetPositiondbconn As String
+
+    Friend mstrScreenDB As String
+
+    Friend mstrZALRORO As String
+
+    ''' <summary>The form's list, under the name this code uses.</summary>
+    Private ReadOnly Property olvNetPosition As InheritedList.InheritedVirtualListfast
+        Get
+            Return lstNetPosition
+        End Get
+    End Property
+
+    Friend orbxNest As Object
+
+    Friend tokenUnderlyingSeperator As Object
+
+    Friend WithEvents tslblNetMTMPL As New System.Windows.Forms.ToolStripStatusLabel
+
+    ''' <summary>The form's list, under the name this code uses.</summary>
+    Private ReadOnly Property ucrlNPListV As InheritedList.InheritedVirtualListfast
+        Get
+            Return lstNetPosition
+        End Get
+    End Property
+
+    Private Sub ucrlNPListV_SaveColumnPositionSize(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    ''' <summary>The form's search control, under the name this code uses.</summary>
+    Private ReadOnly Property ucrlTop As SearchControl.SearchControl
+        Get
+            Return uc_SearchControl
+        End Get
+    End Property
+
+    ''' <summary>The form's list, under the name this code uses.</summary>
+    Private ReadOnly Property vobjNetPositionList As InheritedList.InheritedVirtualListfast
+        Get
+            Return lstNetPosition
+        End Get
+    End Property
+
+    Private Function 쿼(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Function 퀏(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Function 퀔(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    ''' <summary>The form's list, under the name this code calls.</summary>
+    Private Function 퀭() As InheritedList.InheritedVirtualListfast
+        Return lstNetPosition
+    End Function
+
+    Friend 퀰 As Object
+
+    Private Function 퀵(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Function 퀿(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Function 큃(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Function 큕(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Function 큞(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Function 큣(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Function 클(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+    Private Function 큵(ParamArray ByVal args() As Object) As Object
+        Return Nothing
+    End Function
+
+End Class

@@ -329,7 +329,7 @@ Partial Public Class frmListNetPosition
 
     Friend NotInheritable Class GlobalConstants
         Public Shared EmptyString As Object
-        Public Shared FontName As Object
+        Public Const FontName As String = "Microsoft Sans Serif"
         Public Shared FormNameNetPosition As Object
         Public Shared FormNetPositionName As Object
     End Class
@@ -542,14 +542,14 @@ Partial Public Class frmListNetPosition
         Public Shared DefaultForms As Object
         Public Const ENCF_ESC_ACTIVE As String = "ENCF_ESC_ACTIVE"
         Public Const ENCF_FILTER_START_TIME As String = "ENCF_FILTER_START_TIME"
-        Public Const ENCF_WIN_FLAG As String = "ENCF_WIN_FLAG"
-        Public Const ENCF_WIN_FLASH As String = "ENCF_WIN_FLASH"
+        Public Shared ENCF_WIN_FLAG As Boolean
+        Public Shared ENCF_WIN_FLASH As Boolean
         Public Shared Is2ndLvlActive As Boolean
         Public Shared IsCommodity As Boolean
         Public Shared IsMultiLogin As Boolean
         Public Shared PriceTouchLine As Object
         Public Const SENDMULTIVIEW_FLAG As String = "SENDMULTIVIEW_FLAG"
-        Public Const SET_ACTIVE_FORM_FLAG As String = "SET_ACTIVE_FORM_FLAG"
+        Public Shared SET_ACTIVE_FORM_FLAG As Boolean
         Public Const SET_EXCH_ON_SCREEN As String = "SET_EXCH_ON_SCREEN"
         Public Const SMARTFX_TITLE As String = "SMARTFX_TITLE"
         Public Shared SelectedArea As Object
@@ -939,3 +939,67 @@ Partial Public Class frmListNetPosition
     End Function
 
 End Class
+
+Namespace Global.Utilities
+    ''' <summary>The names and texts that the net position window's layout gives its controls.</summary>
+    Friend NotInheritable Class Constants
+        Public Const BottomRightPanel As String = "BottomRightPanel"
+        Public Const ButtonName As String = "ButtonName"
+        Public Const ButtonNameBuyUPValue As String = "ButtonNameBuyUPValue"
+        Public Const ButtonNameNetQty As String = "ButtonNameNetQty"
+        Public Const ButtonNameProduct As String = "ButtonNameProduct"
+        Public Const ButtonNameSL As String = "ButtonNameSL"
+        Public Const ButtonNameSLM As String = "ButtonNameSLM"
+        Public Const CheckBoxName As String = "CheckBoxName"
+        Public Const CheckBoxName1 As String = "CheckBoxName1"
+        Public Const CheckBoxName2 As String = "CheckBoxName2"
+        Public Const ComboBoxName1 As String = "ComboBoxName1"
+        Public Const EmptyString As String = ""
+        Public Const LabelName As String = "LabelName"
+        Public Const LabelNameFilter As String = "LabelNameFilter"
+        Public Const ListName As String = "ListName"
+        Public Const PanelName As String = "PanelName"
+        Public Const PanelNameBottom As String = "PanelNameBottom"
+        Public Const PanelNameTop As String = "PanelNameTop"
+        Public Const PanelNameTotal As String = "PanelNameTotal"
+        Public Const SearchControlName As String = "SearchControlName"
+        Public Const TablePanel As String = "TablePanel"
+        Public Const TsLeftPad As String = "TsLeftPad"
+        Public Const netPositionListCount As String = "netPositionListCount"
+        Public Const nextSearchCount As String = "nextSearchCount"
+        Public Const spaceBetweenNextSearschAndMessage As String = "spaceBetweenNextSearschAndMessage"
+        Public Const spaceBetweenPriceSearch As String = "spaceBetweenPriceSearch"
+        Public Const stBOId As String = "stBOId"
+        Public Const stBOName As String = "stBOName"
+        Public Const stData As String = "stData"
+    End Class
+End Namespace
+
+Namespace Global.Constants
+    ''' <summary>The texts that the net position window writes to the log before a value or error.</summary>
+    Friend NotInheritable Class ErrorMsgConstants
+        Public Const CARRY_FWD_QTY_BUY As String = "CARRY_FWD_QTY_BUY"
+        Public Const CARRY_FWD_QTY_SELL As String = "CARRY_FWD_QTY_SELL"
+        Public Const DQTY_BUY As String = "DQTY_BUY"
+        Public Const DQTY_SELL As String = "DQTY_SELL"
+        Public Const ERRMSG_AUTOLIST_NETPOS_EXCEP As String = "ERRMSG_AUTOLIST_NETPOS_EXCEP"
+        Public Const ERRMSG_EXCEPTION As String = "ERRMSG_EXCEPTION"
+        Public Const ERRMSG_NOMATCH_NESTEDREC As String = "ERRMSG_NOMATCH_NESTEDREC"
+        Public Const ERRMSG_RECORD_NOTFOUND As String = "ERRMSG_RECORD_NOTFOUND"
+        Public Const ERRMSG_ROW_NOTFOUND As String = "ERRMSG_ROW_NOTFOUND"
+        Public Const SCRNACTION As String = "SCRNACTION"
+        Public Const SQUAREUP_QTY As String = "SQUAREUP_QTY"
+        Public Const TOTAL_QTY_BUY As String = "TOTAL_QTY_BUY"
+        Public Const TOTAL_QTY_SELL As String = "TOTAL_QTY_SELL"
+    End Class
+End Namespace
+
+Namespace Global.AppCommon
+    ''' <summary>The display settings that the net position window reads.</summary>
+    Friend NotInheritable Class GlobalData
+        Public Shared blnGroupDigits As Boolean
+        Public Shared blnSplitIntradayColumns As Boolean
+        Public Shared blnTruncatePrices As Boolean
+        Public Shared objMultiplierHash As Object
+    End Class
+End Namespace

@@ -174,9 +174,9 @@ Partial Public Class frmListNetPosition_TradeWise
 
         Try
 
-            arrSelectedExchange = ListView.GetAllTheSelectedValues(CommonFunctions.EXCHANGE)
-            arrSelectedTokenType = ListView.GetAllTheSelectedValues(CommonFunctions.TOKEN_TYPE)
-            arrSelectedToken = ListView.GetAllTheSelectedValues(CommonFunctions.TOKEN)
+            arrSelectedExchange = lstNetPosition.GetAllTheSelectedValues(CommonFunctions.EXCHANGE)
+            arrSelectedTokenType = lstNetPosition.GetAllTheSelectedValues(CommonFunctions.TOKEN_TYPE)
+            arrSelectedToken = lstNetPosition.GetAllTheSelectedValues(CommonFunctions.TOKEN)
 
             If arrSelectedExchange Is Nothing OrElse arrSelectedExchange.Length = 0 OrElse arrSelectedTokenType Is Nothing OrElse arrSelectedTokenType.Length = 0 OrElse arrSelectedToken Is Nothing OrElse arrSelectedToken.Length = 0 Then Return
 
@@ -473,7 +473,7 @@ Partial Public Class frmListNetPosition_TradeWise
 
                         ' With no exchange id column, arrIndexes stays Nothing and the Else branch
                         ' finds nothing either.
-                        If mintExchangeIdColumnNo >= 0 Then arrIndexes = ListView.FindTextMatchsInRange(strKey, 0, mintExchangeIdColumnNo, False)
+                        If mintExchangeIdColumnNo >= 0 Then arrIndexes = lstNetPosition.FindTextMatchsInRange(strKey, 0, mintExchangeIdColumnNo, False)
 
                         Dim dblPrice As Double
                         Dim dblValue As Double
@@ -489,10 +489,10 @@ Partial Public Class frmListNetPosition_TradeWise
 
                                         Dim blnProcessedForQty As Boolean = False
                                         If Not mintFuturePriceColumnNo < 0 Then
-                                            dblPrice = ListView.GetItemAt(intListIndex2, mintFuturePriceColumnNo)
+                                            dblPrice = lstNetPosition.GetItemAt(intListIndex2, mintFuturePriceColumnNo)
                                         End If
                                         If Not mintValuePriceColumnNo < 0 Then
-                                            dblValue = ListView.GetItemAt(intListIndex2, mintValuePriceColumnNo)
+                                            dblValue = lstNetPosition.GetItemAt(intListIndex2, mintValuePriceColumnNo)
                                         End If
                                         ' The net total is kept incrementally: the row's old value
                                         ' is subtracted, UpdateMTM recalculates the row, then the
@@ -503,10 +503,10 @@ Partial Public Class frmListNetPosition_TradeWise
                                         UpdateMTM(strToken2, intListIndex2, strInstrumentType, intExchangeType, strKey.ToString, dblQty, False)
 
                                         If Not mintFuturePriceColumnNo < 0 Then
-                                            dblPrice = ListView.GetItemAt(intListIndex2, mintFuturePriceColumnNo)
+                                            dblPrice = lstNetPosition.GetItemAt(intListIndex2, mintFuturePriceColumnNo)
                                         End If
                                         If Not mintValuePriceColumnNo < 0 Then
-                                            dblValue = ListView.GetItemAt(intListIndex2, mintValuePriceColumnNo)
+                                            dblValue = lstNetPosition.GetItemAt(intListIndex2, mintValuePriceColumnNo)
                                         End If
                                         mdblNetMTMPL += dblValue
                                     End If
@@ -516,7 +516,7 @@ Partial Public Class frmListNetPosition_TradeWise
 
                         Else
                             ' The fallback match updates rows but never adjusts mdblNetMTMPL.
-                            If mintExchangeIdColumnNo >= 0 Then arrIndexes = ListView.FindTextMatchsInRange(strKey, 0, mintExchangeIdColumnNo, True)
+                            If mintExchangeIdColumnNo >= 0 Then arrIndexes = lstNetPosition.FindTextMatchsInRange(strKey, 0, mintExchangeIdColumnNo, True)
 
                             If arrIndexes IsNot Nothing AndAlso arrIndexes.Length > 0 Then
                                 '
@@ -578,16 +578,16 @@ Partial Public Class frmListNetPosition_TradeWise
     ''' cell throws here, because nothing catches it.
     ''' </summary>
     Public Function GetTotMTM() As Double
-        If CType(ListView, FasTradeListview.VirtualObjectListView).GetItemCount() > 0 Then
+        If CType(lstNetPosition, FasTradeListview.VirtualObjectListView).GetItemCount() > 0 Then
             Dim token As Object
             Dim CalcFutureValue As Integer = 2
             Dim intcount As Integer = 0
             Dim strNetPL As String
             Dim dblNetPL As Double
             Dim dblTotMTM As Double
-            For intcount = 0 To CType(ListView, FasTradeListview.VirtualObjectListView).GetItemCount() - 1
-                With ListView
-                    token = CType(ListView, FasTradeListview.VirtualObjectListView).GetModelObject(intcount)
+            For intcount = 0 To CType(lstNetPosition, FasTradeListview.VirtualObjectListView).GetItemCount() - 1
+                With lstNetPosition
+                    token = CType(lstNetPosition, FasTradeListview.VirtualObjectListView).GetModelObject(intcount)
                     If mintValuePriceColumnNo <> -999 Then
                         strNetPL = .GetValueOfObjectAt(token, mintValuePriceColumnNo).Trim
                         dblNetPL = IIf(strNetPL.Length > 0, strNetPL, 0)
@@ -612,13 +612,13 @@ Partial Public Class frmListNetPosition_TradeWise
 
         If blnCheckCustodyQty Then
 
-            If Not mintCustodyQtyColumnNo < 0 Then strCalcuValue1 = ListView.GetItemAt(intIndex, mintCustodyQtyColumnNo)
-            If Not mintValuePriceColumnNo < 0 Then strCalcuValue2 = ListView.GetItemAt(intIndex, mintValuePriceColumnNo)
+            If Not mintCustodyQtyColumnNo < 0 Then strCalcuValue1 = lstNetPosition.GetItemAt(intIndex, mintCustodyQtyColumnNo)
+            If Not mintValuePriceColumnNo < 0 Then strCalcuValue2 = lstNetPosition.GetItemAt(intIndex, mintValuePriceColumnNo)
 
         Else
 
-            If Not mintFutureValueColumnNo < 0 Then strCalcuValue1 = ListView.GetItemAt(intIndex, mintFutureValueColumnNo)
-            If Not mintFuturePriceColumnNo < 0 Then strCalcuValue2 = ListView.GetItemAt(intIndex, mintFuturePriceColumnNo)
+            If Not mintFutureValueColumnNo < 0 Then strCalcuValue1 = lstNetPosition.GetItemAt(intIndex, mintFutureValueColumnNo)
+            If Not mintFuturePriceColumnNo < 0 Then strCalcuValue2 = lstNetPosition.GetItemAt(intIndex, mintFuturePriceColumnNo)
 
         End If
 
@@ -640,13 +640,13 @@ Partial Public Class frmListNetPosition_TradeWise
 
         If booGetOrSet Then
 
-            If Not mintCustodyQtyColumnNo < 0 Then strCustodyQty = ListView.GetItemAtNew(intIndex, mintCustodyQtyColumnNo)
-            If Not mintValuePriceColumnNo < 0 Then strValuePrice = ListView.GetItemAtNew(intIndex, mintValuePriceColumnNo)
+            If Not mintCustodyQtyColumnNo < 0 Then strCustodyQty = lstNetPosition.GetItemAtNew(intIndex, mintCustodyQtyColumnNo)
+            If Not mintValuePriceColumnNo < 0 Then strValuePrice = lstNetPosition.GetItemAtNew(intIndex, mintValuePriceColumnNo)
 
         Else
 
-            If Not mintFutureValueColumnNo < 0 Then strCustodyQty = ListView.GetItemAtNew(intIndex, mintFutureValueColumnNo)
-            If Not mintFuturePriceColumnNo < 0 Then strValuePrice = ListView.GetItemAtNew(intIndex, mintFuturePriceColumnNo)
+            If Not mintFutureValueColumnNo < 0 Then strCustodyQty = lstNetPosition.GetItemAtNew(intIndex, mintFutureValueColumnNo)
+            If Not mintFuturePriceColumnNo < 0 Then strValuePrice = lstNetPosition.GetItemAtNew(intIndex, mintFuturePriceColumnNo)
 
         End If
 

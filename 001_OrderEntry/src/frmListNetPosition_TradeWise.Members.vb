@@ -549,4 +549,24 @@ Partial Public Class frmListNetPosition_TradeWise
         Return Nothing
     End Function
 
+    ''' <summary>The blank text and the column names of the selected rows' exchange and token.</summary>
+    Friend NotInheritable Class CommonFunctions
+        Public Const BLANK As String = ""
+        Public Const EXCHANGE As String = "EXCHANGE"
+        Public Const TOKEN As String = "TOKEN"
+        Public Const TOKEN_TYPE As String = "TOKEN_TYPE"
+    End Class
+
 End Class
+
+Namespace Global.LocalDb
+    ''' <summary>The field names of the start-of-day position rows of the local database.</summary>
+    Friend NotInheritable Class ResultField
+        Public Const EXCHANGE As String = "EXCHANGE"
+        Public Const MARKET As String = "MARKET"
+        Public Const PRODUCT_TYPE As String = "PRODUCT_TYPE"
+        Public Const SEGMENTID As String = "SEGMENTID"
+        Public Const TOKEN As String = "TOKEN"
+        Public Const USERID As String = "USERID"
+    End Class
+End Namespace

@@ -4,7 +4,7 @@ Imports System.Text
 Imports GUI
 Imports functn = KeyMaps.LanguageDefination
 Imports LocalDb
-Imports RenmeRioListview
+Imports FasTradeListview
 Imports System.Runtime.InteropServices
 Imports BrokerageApp
 Imports InheritedList

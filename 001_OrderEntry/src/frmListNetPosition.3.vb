@@ -4,6 +4,7 @@ Imports System.IO
 Imports System.Runtime.InteropServices
 Imports Crownwood.Magic.Docking
 Imports Infrastructure
+Imports LV_COLUMN = frmListNetPosition_TradeWise.LV_COLUMN
 
 Partial Public Class frmListNetPosition
     Inherits GUI.cmpForm

@@ -6,6 +6,7 @@ Imports FasTradeListview
 Imports Infrastructure
 Imports Utilities
 Imports Utilities.UtilitiesHelper
+Imports MyColumnHeader = frmListNetPosition_TradeWise.MyColumnHeader
 
 #End Region
 

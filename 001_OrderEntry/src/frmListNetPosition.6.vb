@@ -65,7 +65,7 @@ Partial Public Class frmListNetPosition
 
     Public Overloads Sub ListNetPosition(ByVal pblnGetValuesFromControl As Boolean, ByVal pblnSetPrefix As Boolean, ByVal pstrUsID As String, ByVal pstrExch As String, ByVal pstrToken As String, ByVal pobjRecordHelper As RecordSplitter.RecordHelper, ByVal pstrData As String)
         If InvokeRequired Then
-            Dim lDelListNetPosition As New del_ListNetPosition(AddressOf ListNetPosition)
+            Dim lDelListNetPosition As New frmListNetPosition_TradeWise.del_ListNetPosition(AddressOf ListNetPosition)
             Dim lar As IAsyncResult
             ' The calling thread polls every 5 ms until the UI thread has run this same method, so
             ' it blocks until the refresh is done. EndInvoke then rethrows any exception raised on

@@ -20,6 +20,75 @@ Partial Public Class frmListNetPosition
         ListNetPosition(pblnGetValuesFromControl, pblnSetPrefix, pstrUsID, pstrExch, pstrToken, pobjRecordHelper, pstrData)
     End Sub
 
+    ''' <summary>The list of positions, which the blocked users window focuses.</summary>
+    Friend ReadOnly Property objPositionCtrl As InheritedList.InheritedVirtualListfast
+        Get
+            Return NetPositionList
+        End Get
+    End Property
+
+    ''' <summary>The selection of exchange, market, account and symbol that the list is filtered by.</summary>
+    Friend ReadOnly Property ctlFilter As SearchControl.SearchControl
+        Get
+            Return spActivateColorConfig
+        End Get
+    End Property
+
+    ''' <summary>The account selection, which a window that embeds this one hides.</summary>
+    Friend ReadOnly Property ctlBackOffice As SearchControl.SearchControl
+        Get
+            Return spActivateColorConfig
+        End Get
+    End Property
+
+    ''' <summary>The top button panel, which a window that embeds this one hides.</summary>
+    Friend ReadOnly Property pnl1 As GUI.cmpPanel
+        Get
+            Return TopControlPanel
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Opens the window filtered by the given account, exchange, market, segment and contract;
+    ''' blank values leave the selection as it is.
+    ''' </summary>
+    Public Sub OpenNetPosition(ByVal pstrBackOfficeId As String, ByVal pstrExchangeId As String, ByVal pstrMarketId As String, ByVal pstrSegmentId As String, ByVal pstrToken As String, ByVal pstrSymbol As String, ByVal pstrSeries As String, ByVal pstrInstrumentType As String, ByVal pstrExpiryDate As String, ByVal pstrStrikePrice As String, ByVal pstrOptionType As String, ByVal pstrBuySellIndicator As String, ByVal pstrIntraDay As String, ByVal pstrGroup As String, ByVal pstrBookType As String, ByVal pstrAggregate As String, ByVal pstrStatus As String)
+        With spActivateColorConfig
+            If Not String.IsNullOrEmpty(pstrBackOfficeId) Then .SelectedAccount = pstrBackOfficeId
+            If Not String.IsNullOrEmpty(pstrExchangeId) Then .SelectedExchangeId = pstrExchangeId
+            If Not String.IsNullOrEmpty(pstrMarketId) Then .SelectedMarketId = pstrMarketId
+            If Not String.IsNullOrEmpty(pstrSegmentId) Then .SelectedSegmentId = pstrSegmentId
+            If Not String.IsNullOrEmpty(pstrSymbol) Then .SelectedSymbol = pstrSymbol
+            If Not String.IsNullOrEmpty(pstrSeries) Then .SelectedSeries = pstrSeries
+            If Not String.IsNullOrEmpty(pstrInstrumentType) Then .SelectedInstrumentName = pstrInstrumentType
+            If Not String.IsNullOrEmpty(pstrExpiryDate) Then .SelectedDisplayExpiryDate = pstrExpiryDate
+            If Not String.IsNullOrEmpty(pstrOptionType) Then .SelectedOptionType = pstrOptionType
+            If Not String.IsNullOrEmpty(pstrBuySellIndicator) Then .SelectedBuySell = pstrBuySellIndicator
+        End With
+        Me.Visible = True
+        ListNetPositions(True, True, True, "", "", pstrToken, Nothing, "")
+    End Sub
+
+    ''' <summary>The address and filter of a request; the account is part of the filter already read from the controls.</summary>
+    Private Function GetParameterValues(ByVal userID As String, ByVal exchangeid As String, ByVal marketid As String, ByVal account As String) As String
+        Return GetParameterValues(userID, exchangeid, marketid)
+    End Function
+
+    ''' <summary>Whether a row's key is filtered out; the other two values play no part.</summary>
+    Private Function FilterDataRow(ByVal pstrUniqueKey As String, ByVal p1 As Object, ByVal p2 As Object) As Boolean
+        Return FilterDataRow(pstrUniqueKey)
+    End Function
+
+    Private Function ShowMessage(ByVal pobjOwner As IWin32Window, ByVal pstrText As String, ByVal pstrTitle As String, ByVal pstrHeading As String, ByVal pobjIcon As MessageBoxIcon) As DialogResult
+        Return ShowMessages.ShowMessage(pobjOwner, pstrText, pstrTitle, pstrHeading, pobjIcon)
+    End Function
+
+    Private Delegate Sub ListNetPositionsCallback()
+    Private Delegate Sub SetTextCallback(ByVal ldblNetMTMPL As Double)
+
+    Friend mintDayBuyQty As Long
+    Friend mintDaySellQty As Long
+
     ''' <summary>Lists the positions of the key user|exchange|token.</summary>
     Private Sub _RepDataToListNetPosition(ByVal pstrKey As String)
         Dim strParts() As String = (pstrKey & DELIMITER_PIPE & DELIMITER_PIPE).Split(CChar(DELIMITER_PIPE))
@@ -324,7 +393,9 @@ Partial Public Class frmListNetPosition
         Return Nothing
     End Function
 
-    Private Sub GetScreenDatabaseConnection(ByVal sender As Object, ByVal e As EventArgs)
+    ''' <summary>Hands the screen layout the net positions database that the views are checked in.</summary>
+    Private Sub GetScreenDatabaseConnection(ByRef pobjDatabaseConn As SqlClient.SqlConnection, ByVal pintScreenId As Integer)
+        pobjDatabaseConn = globalsub.netPositionsDb
     End Sub
 
     Friend NotInheritable Class GlobalConstants
@@ -484,7 +555,14 @@ Partial Public Class frmListNetPosition
 
     Friend Const ROW_TYPE_IDENTIFIER As String = "ROW_TYPE_IDENTIFIER"
 
-    Private Sub RefreshForm(ByVal sender As Object, ByVal e As EventArgs)
+    ''' <summary>Lists the positions again once an order's reply has come back.</summary>
+    Public Sub RefreshForm(ByVal pstrResponse As String, ByVal pstrOrderNumber As String)
+        ListNetPositions(False, True, True, "", "", "", Nothing, "")
+    End Sub
+
+    ''' <summary>Lists the positions again after a position conversion.</summary>
+    Public Sub RefreshOnPosConversion()
+        ListNetPositions(False, True, True, "", "", "", Nothing, "")
     End Sub
 
     Private Function RefreshNetPositions(ParamArray ByVal args() As Object) As Object
@@ -534,9 +612,10 @@ Partial Public Class frmListNetPosition
         Return Nothing
     End Function
 
-    Private Function SetNewNetMTMPL(ParamArray ByVal args() As Object) As Object
-        Return Nothing
-    End Function
+    ''' <summary>Writes a new last traded price and the profit or loss it gives into a row.</summary>
+    Private Sub SetNewNetMTMPL(ByVal strLTP As String, ByVal intRowNo As Integer, ByVal strLotSize As String, ByVal strMktType As String, ByVal strExchange As String, ByVal strTokenNo As String, ByVal dblMultiplier As Double, Optional ByVal blnIsNew As Boolean = False)
+        UpdateLTPAndMTM(strLTP, intRowNo, strLotSize, strMktType, strExchange, strTokenNo, dblMultiplier, blnIsNew)
+    End Sub
 
     Friend NotInheritable Class SharedFunctions
         Public Shared DefaultForms As Object
@@ -580,6 +659,21 @@ Partial Public Class frmListNetPosition
     End Class
 
     Friend NotInheritable Class TextValues
+        Public Shared Function GetSelectedProductName(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Shared Function GetUnsettledBuyExProduct(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Shared Function GetUnsettledBuyExProductName(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Shared Function GetUnsettledSaleProduct(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Shared Function GetUnsettledSaleProductName(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
         Public Shared Function GetCurrentProduct(ParamArray ByVal args() As Object) As Object
             Return Nothing
         End Function
@@ -616,13 +710,15 @@ Partial Public Class frmListNetPosition
         Public Shared UserId As Object
     End Class
 
-    Friend UserMessage As Object
+    Friend Const UserMessage As String = "UserMessage"
 
     Friend NotInheritable Class UserPrefValue
         Public Shared SelectDay As Object
     End Class
 
-    Private Sub VstlListNetPosition_ColumnResizePositionComplete(ByVal sender As Object, ByVal e As EventArgs)
+    ''' <summary>A column moved or resized: the positions are listed again in the new layout.</summary>
+    Private Sub VstlListNetPosition_ColumnResizePositionComplete()
+        ListNetPosition(False, True, "", "", "", Nothing, "")
     End Sub
 
     Private Sub _ItemChanged(ByVal sender As Object, ByVal e As EventArgs)
@@ -750,7 +846,26 @@ Partial Public Class frmListNetPosition
 
     Friend g_strApplicationPath As String
 
-    Friend globalsub As Object
+    Friend NotInheritable Class globalsub
+        Public Shared IsConsolHeaderDisplay As Boolean
+        Public Shared IsFullHeaderDisplay As Boolean
+        Public Shared NSEFOIsEntitled As Boolean
+        Public Shared mblnIsLogClkSeg As Boolean
+        Public Shared mobjPendingOrderSQLite As SqlClient.SqlConnection
+        Public Shared mobjTempTradeQueueSQLite As Object
+        Public Shared mobjTempTradeSQLite As SqlClient.SqlConnection
+        Public Shared netPositionsDb As SqlClient.SqlConnection
+        Public Shared objUserPreference As Object
+        Public Shared Function CheckWhetherRespinserequired(ParamArray ByVal args() As Object) As Boolean
+            Return False
+        End Function
+        Public Shared Function GetPrevClickTime() As Object
+            Return Nothing
+        End Function
+        Public Shared Function StopProcessing(ParamArray ByVal args() As Object) As Boolean
+            Return False
+        End Function
+    End Class
 
     Private Function init(ParamArray ByVal args() As Object) As Object
         Return Nothing
@@ -838,7 +953,14 @@ Partial Public Class frmListNetPosition
 
     Friend moCarryForwardData As Object
 
-    Friend modGlobal As Object
+    Friend NotInheritable Class modGlobal
+        Public Shared gblnDigitGrouping As Boolean
+        Public Shared gblnRefreshOnFOSTC As Boolean
+        Public Shared gblnRefreshOnFOSTCTrade As Boolean
+        Public Shared gblnShowNSEColumns As Boolean
+        Public Shared gblnTruncateDecimals As Boolean
+        Public Shared gintDisplayDecimals As Integer
+    End Class
 
     Friend mstrBuyorSell As String
 

@@ -41,7 +41,7 @@ Partial Public Class frmListNetPosition_TradeWise
     ''' both.
     ''' </summary>
     Private Sub SuspendControls(ByVal pblnDisable As Boolean)
-        MyBase.cmbPortfolio.Enabled = pblnDisable
+        Me.cmbPortfolio.Enabled = pblnDisable
         Me.btnGo.Enabled = pblnDisable
 
     End Sub
@@ -56,7 +56,7 @@ Partial Public Class frmListNetPosition_TradeWise
     ''' </summary>
     Private Function ControlEnabled() As Boolean
 
-        If Not MyBase.cmbPortfolio.Enabled OrElse Not Me.btnGo.Enabled Then
+        If Not Me.cmbPortfolio.Enabled OrElse Not Me.btnGo.Enabled Then
             Return True
         Else
             Return False
@@ -124,7 +124,7 @@ Partial Public Class frmListNetPosition_TradeWise
     Private ReadOnly Property GetSearchByValue() As String
         Get
 
-            Select Case MyBase.cmbSearchByType.Text.ToUpper
+            Select Case Me.cmbSearchByType.Text.ToUpper
 
                 Case VIEW_VVNETPOSITON.ToUpper
 

@@ -494,16 +494,16 @@ Partial Public Class frmListNetPosition_TradeWise
                             ' CInt rounds the net quantity and throws OverflowException outside
                             ' the Int32 range, and CInt(lExchange) needs a numeric exchange id.
                             ' Either failure ends the row through the Catch block.
-                            lBuilder.Append(FormatNumber(CalculateMTM(CInt(lExchange), lMarket, lPrice, CInt(lNetTotalQuantity), lNetAveragePrice, lMultiplier), 4))
+                            lBuilder.Append(FormatNumber(CalculateNetValue(CInt(lExchange), lMarket, lPrice, CInt(lNetTotalQuantity), lNetAveragePrice, lMultiplier), 4))
                         Else
-                            lBuilder.Append(FormatNumber(CalculateMTM(CInt(lExchange), lMarket, lPrice, CInt(lNetTotalQuantity), lNetAveragePrice, lMultiplier), 2))
+                            lBuilder.Append(FormatNumber(CalculateNetValue(CInt(lExchange), lMarket, lPrice, CInt(lNetTotalQuantity), lNetAveragePrice, lMultiplier), 2))
                         End If
 
                     Case LABEL_TRADE_PRICE
                         If lMarket = MKT_CURRENCY_VALUE Then
-                            lBuilder.Append(FormatNumber(CalculateMTM(CInt(lExchange), lMarket, lPrice, CInt(lTodayNetQuantity), lTodayAveragePrice, lMultiplier), 4))
+                            lBuilder.Append(FormatNumber(CalculateNetValue(CInt(lExchange), lMarket, lPrice, CInt(lTodayNetQuantity), lTodayAveragePrice, lMultiplier), 4))
                         Else
-                            lBuilder.Append(FormatNumber(CalculateMTM(CInt(lExchange), lMarket, lPrice, CInt(lTodayNetQuantity), lTodayAveragePrice, lMultiplier), 2))
+                            lBuilder.Append(FormatNumber(CalculateNetValue(CInt(lExchange), lMarket, lPrice, CInt(lTodayNetQuantity), lTodayAveragePrice, lMultiplier), 2))
                         End If
 
                     Case LABEL_LOT

@@ -432,12 +432,12 @@ Partial Public Class frmListNetPosition_TradeWise
                             ' The exchange id must be numeric for CInt. The quantity is rounded to
                             ' Int32, so values out of range throw and end in the Catch.
                             output_str.Append(
-                                FormatNumber(MTM_OVER_VALUE_CAL(CInt(exc), market_id, last_rate, CInt(bep_qty),
+                                FormatNumber(CalculateNetValue(CInt(exc), market_id, last_rate, CInt(bep_qty),
                                                                 bep_rate, order_nr), 4, TriState.UseDefault,
                                              TriState.UseDefault, TriState.UseDefault))
                         Else
                             output_str.Append(
-                                FormatNumber(MTM_OVER_VALUE_CAL(CInt(exc), market_id, last_rate, CInt(bep_qty),
+                                FormatNumber(CalculateNetValue(CInt(exc), market_id, last_rate, CInt(bep_qty),
                                                                 bep_rate, order_nr), 2, TriState.UseDefault,
                                              TriState.UseDefault, TriState.UseDefault))
                         End If
@@ -446,12 +446,12 @@ Partial Public Class frmListNetPosition_TradeWise
                             ' This column marks the net position from grid totals, while the
                             ' previous column marks the break-even position.
                             output_str.Append(
-                                FormatNumber(MTM_OVER_VALUE_CAL(CInt(exc), market_id, last_rate, CInt(net_qty),
+                                FormatNumber(CalculateNetValue(CInt(exc), market_id, last_rate, CInt(net_qty),
                                                                 net_rate, order_nr), 4, TriState.UseDefault,
                                              TriState.UseDefault, TriState.UseDefault))
                         Else
                             output_str.Append(
-                                FormatNumber(MTM_OVER_VALUE_CAL(CInt(exc), market_id, last_rate, CInt(net_qty),
+                                FormatNumber(CalculateNetValue(CInt(exc), market_id, last_rate, CInt(net_qty),
                                                                 net_rate, order_nr), 2, TriState.UseDefault,
                                              TriState.UseDefault, TriState.UseDefault))
                         End If

@@ -5,6 +5,33 @@
 ''' </summary>
 Partial Public Class frmListNetPosition_TradeWise
 
+    ''' <summary>
+    ''' Sets the selection to the given account, exchange, market, segment and contract, then
+    ''' lists the positions.
+    ''' </summary>
+    Private Sub OnClickMenuItemPF(ByVal pstrBackOfficeId As String, ByVal pstrExchangeId As String, ByVal pstrMarketId As String, ByVal pstrSegmentId As String, ByVal pstrToken As String, ByVal pstrSymbol As String, ByVal pstrSeries As String, ByVal pstrInstrumentType As String, ByVal pstrExpiryDate As String, ByVal pstrStrikePrice As String, ByVal pstrOptionType As String, ByVal pstrBuySellIndicator As String, ByVal pstrIntraDay As String, ByVal pstrGroup As String, ByVal pstrBookType As String, ByVal pstrAggregate As String, ByVal pstrStatus As String, ByVal pstrExtra As String)
+        With uc_SearchControl
+            If Not String.IsNullOrEmpty(pstrBackOfficeId) Then .SelectedAccount = pstrBackOfficeId
+            If Not String.IsNullOrEmpty(pstrExchangeId) Then .SelectedExchangeId = pstrExchangeId
+            If Not String.IsNullOrEmpty(pstrMarketId) Then .SelectedMarketId = pstrMarketId
+            If Not String.IsNullOrEmpty(pstrSegmentId) Then .SelectedSegmentId = pstrSegmentId
+            If Not String.IsNullOrEmpty(pstrSymbol) Then .SelectedSymbol = pstrSymbol
+            If Not String.IsNullOrEmpty(pstrBuySellIndicator) Then .SelectedBuySell = pstrBuySellIndicator
+        End With
+        OnClickMenuItemPF()
+    End Sub
+
+    Private Function ShowMessage(ByVal pobjOwner As IWin32Window, ByVal pstrText As String, ByVal pstrTitle As String, ByVal pstrHeading As String, ByVal pobjIcon As MessageBoxIcon) As DialogResult
+        Return ShowMessages.ShowMessage(pobjOwner, pstrText, pstrTitle, pstrHeading, pobjIcon)
+    End Function
+
+    Private Delegate Sub bg(ByVal pRecordResult As String, ByVal selectedTab As String)
+    Private Delegate Sub DelegateExecuteBSOMW()
+    Private Delegate Sub UpdateMTMPLegOnControlDelegate(ByVal ldblNetMTMPL As Double)
+
+    Friend WithEvents cmbPortfolio As New GUI.cmpCombobox
+    Friend WithEvents cmbSearchByType As New GUI.cmpCombobox
+
     ''' <summary>Lists the positions of the key user^exchange^token.</summary>
     Private Sub ProcessListNetPositionsData(ByVal pstrKey As String)
         Dim strParts() As String = (pstrKey & "^^").Split("^"c)
@@ -62,9 +89,6 @@ Partial Public Class frmListNetPosition_TradeWise
     Private Sub CalcIncomingTick(ByVal sender As Object, ByVal e As EventArgs)
     End Sub
 
-    Private Function CalculateMTM(ParamArray ByVal args() As Object) As Object
-        Return Nothing
-    End Function
 
     Private Function CheckFilterChanging(ParamArray ByVal args() As Object) As Object
         Return Nothing
@@ -143,7 +167,9 @@ Partial Public Class frmListNetPosition_TradeWise
         Return Nothing
     End Function
 
-    Private Sub GetDatabaseConnectionEventHandler(ByVal sender As Object, ByVal e As EventArgs)
+    ''' <summary>Hands the screen layout the net positions database.</summary>
+    Private Sub GetDatabaseConnectionEventHandler(ByRef pobjDatabaseConn As SqlClient.SqlConnection, ByVal pintScreenId As Integer)
+        pobjDatabaseConn = mstrNetPositiondbconn
     End Sub
 
     Private Function GetExchangeId(ParamArray ByVal args() As Object) As Object
@@ -287,7 +313,9 @@ Partial Public Class frmListNetPosition_TradeWise
 
     Friend Const OPTION_TYPE_CA As String = "OPTION_TYPE_CA"
 
-    Private Sub OnRefreshNetPositionBookAfterPartialDownload(ByVal sender As Object, ByVal e As EventArgs)
+    ''' <summary>A partial download has ended: the positions are listed again.</summary>
+    Private Sub OnRefreshNetPositionBookAfterPartialDownload()
+        ListNetPositions(False, True, True, STR_EMPTY, STR_EMPTY, STR_EMPTY, Nothing, STR_EMPTY)
     End Sub
 
     Private Function OrderSummry(ParamArray ByVal args() As Object) As Object
@@ -416,7 +444,7 @@ Partial Public Class frmListNetPosition_TradeWise
 
     Friend eMemory As Object
 
-    Friend gblnAssignedBranchesOption As Boolean
+    Friend gblnAssignedBranchesOption As String = ""
 
     ''' <summary>The login details of the session.</summary>
     Private ReadOnly Property gobjLoginDetails As Utilities.UtilitiesHelper.UtilityLoginDetails
@@ -429,7 +457,9 @@ Partial Public Class frmListNetPosition_TradeWise
         Return Nothing
     End Function
 
-    Private Sub lstNetPosition_ColumnResizePositionComplete(ByVal sender As Object, ByVal e As EventArgs)
+    ''' <summary>A column moved or resized: the positions are listed again in the new layout.</summary>
+    Private Sub lstNetPosition_ColumnResizePositionComplete()
+        ListNetPositions(False, True, True, STR_EMPTY, STR_EMPTY, STR_EMPTY, Nothing, STR_EMPTY)
     End Sub
 
     ''' <summary>The form's list, under the name this code uses.</summary>
@@ -451,15 +481,37 @@ Partial Public Class frmListNetPosition_TradeWise
         End Get
     End Property
 
-    Friend modGlobal As Object
+    Friend NotInheritable Class modGlobal
+        Public Shared blnIsNetPositionTradeWiseOpen As Boolean
+        Public Shared ZALROROConnection As SqlClient.SqlConnection
+        Public Shared ReadOnly Property LoginDetails As Utilities.UtilitiesHelper.UtilityLoginDetails
+            Get
+                Return 큕.Globals.gobjLoginDetails
+            End Get
+        End Property
+        Public Shared ReadOnly Property objMDI As frmMDI
+            Get
+                Return 큕.Globals.MainForm
+            End Get
+        End Property
+        Public Shared Function CanSaveToZALRORO(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Shared Function SetDockManager(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Shared Function SetSplitterPanelState(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
 
     Friend modVariables As Object
 
-    Friend mstrNetPositiondbconn As String
+    Friend mstrNetPositiondbconn As SqlClient.SqlConnection
 
-    Friend mstrScreenDB As String
+    Friend mstrScreenDB As SqlClient.SqlConnection
 
-    Friend mstrZALRORO As String
+    Friend mstrZALRORO As SqlClient.SqlConnection
 
     ''' <summary>The form's list, under the name this code uses.</summary>
     Private ReadOnly Property olvNetPosition As InheritedList.InheritedVirtualListfast
@@ -468,7 +520,17 @@ Partial Public Class frmListNetPosition_TradeWise
         End Get
     End Property
 
-    Friend orbxNest As Object
+    Friend NotInheritable Class orbxNest
+        Public Shared Controller As String = "Controller"
+        Public Shared FormMap As Object
+        Public Shared IsSaveSearchCriteria As Boolean
+        Public Shared IsUpdateUI As Boolean
+        Public Shared LoginDetails As Object
+        Public Shared ScriptManager As Object
+        Public Shared UtilityEMS As Object
+        Public Shared formCollection As Object
+        Public Shared tabContol As Object
+    End Class
 
     Friend tokenUnderlyingSeperator As Object
 
@@ -481,7 +543,9 @@ Partial Public Class frmListNetPosition_TradeWise
         End Get
     End Property
 
-    Private Sub ucrlNPListV_SaveColumnPositionSize(ByVal sender As Object, ByVal e As EventArgs)
+    ''' <summary>A column moved or resized: the positions are listed again in the new layout.</summary>
+    Private Sub ucrlNPListV_SaveColumnPositionSize()
+        ListNetPositions(False, True, True, STR_EMPTY, STR_EMPTY, STR_EMPTY, Nothing, STR_EMPTY)
     End Sub
 
     ''' <summary>The form's search control, under the name this code uses.</summary>

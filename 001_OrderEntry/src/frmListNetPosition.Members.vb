@@ -83,6 +83,10 @@ Partial Public Class frmListNetPosition
         Return ShowMessages.ShowMessage(pobjOwner, pstrText, pstrTitle, pstrHeading, pobjIcon)
     End Function
 
+    <System.Runtime.InteropServices.DllImport("user32.dll", EntryPoint:="SendMessageW", CharSet:=System.Runtime.InteropServices.CharSet.Unicode)>
+    Private Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal msg As UInt32, ByVal wParam As Int32, ByRef lParam As frmListNetPosition_TradeWise.LV_COLUMN) As Int32
+    End Function
+
     Private Delegate Sub ListNetPositionsCallback()
     Private Delegate Sub SetTextCallback(ByVal ldblNetMTMPL As Double)
 
@@ -1098,6 +1102,11 @@ Namespace Global.Utilities
 End Namespace
 
 Namespace Global.Constants
+    ''' <summary>The text that the net position window logs before an error of its quote updates.</summary>
+    Friend Module NetPositionLogTexts
+        Friend Const any As String = "any"
+    End Module
+
     ''' <summary>The texts that the net position window writes to the log before a value or error.</summary>
     Friend NotInheritable Class ErrorMsgConstants
         Public Const CARRY_FWD_QTY_BUY As String = "CARRY_FWD_QTY_BUY"

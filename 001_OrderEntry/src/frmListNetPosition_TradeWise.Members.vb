@@ -30,6 +30,9 @@ Partial Public Class frmListNetPosition_TradeWise
     Private Delegate Sub UpdateMTMPLegOnControlDelegate(ByVal ldblNetMTMPL As Double)
 
     Friend WithEvents cmbPortfolio As New GUI.cmpCombobox
+    Friend Const VIEW_VVNETPOSITON As String = "VIEW_VVNETPOSITON"
+    Friend Const VIEW_VVCLIENTWISENETPOSITION As String = "VIEW_VVCLIENTWISENETPOSITION"
+    Friend Const VIEW_VVSCRIPTWISENETPOSITION As String = "VIEW_VVSCRIPTWISENETPOSITION"
     Friend WithEvents cmbSearchByType As New GUI.cmpCombobox
 
     ''' <summary>Lists the positions of the key user^exchange^token.</summary>
@@ -297,7 +300,7 @@ Partial Public Class frmListNetPosition_TradeWise
     ''' <summary>The main window.</summary>
     Private ReadOnly Property MainForm As frmMDI
         Get
-            Return 큕.Globals.MainForm
+            Return Global.큕.Globals.MainForm
         End Get
     End Property
 
@@ -449,7 +452,7 @@ Partial Public Class frmListNetPosition_TradeWise
     ''' <summary>The login details of the session.</summary>
     Private ReadOnly Property gobjLoginDetails As Utilities.UtilitiesHelper.UtilityLoginDetails
         Get
-            Return 큕.Globals.gobjLoginDetails
+            Return Global.큕.Globals.gobjLoginDetails
         End Get
     End Property
 
@@ -486,12 +489,12 @@ Partial Public Class frmListNetPosition_TradeWise
         Public Shared ZALROROConnection As SqlClient.SqlConnection
         Public Shared ReadOnly Property LoginDetails As Utilities.UtilitiesHelper.UtilityLoginDetails
             Get
-                Return 큕.Globals.gobjLoginDetails
+                Return Global.큕.Globals.gobjLoginDetails
             End Get
         End Property
         Public Shared ReadOnly Property objMDI As frmMDI
             Get
-                Return 큕.Globals.MainForm
+                Return Global.큕.Globals.MainForm
             End Get
         End Property
         Public Shared Function CanSaveToZALRORO(ParamArray ByVal args() As Object) As Object

@@ -87,6 +87,11 @@ Partial Public Class frmListNetPosition
     Private Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal msg As UInt32, ByVal wParam As Int32, ByRef lParam As frmListNetPosition_TradeWise.LV_COLUMN) As Int32
     End Function
 
+    ''' <summary>The prefix record that a queued quote is read after.</summary>
+    Friend NotInheritable Class MarketWatch
+        Public Const miQueryMessageFail As String = "miQueryMessageFail"
+    End Class
+
     Private Delegate Sub ListNetPositionsCallback()
     Private Delegate Sub SetTextCallback(ByVal ldblNetMTMPL As Double)
 

@@ -21,6 +21,14 @@ Partial Public Class frmListNetPosition_TradeWise
         OnClickMenuItemPF()
     End Sub
 
+    ''' <summary>
+    ''' Recalculates a row's profit or loss at the price of a broadcast; the quantity counted in
+    ''' lots multiplies it.
+    ''' </summary>
+    Private Sub UpdateMTM(ByVal pstrPrice As String, ByVal pintRowIndex As Integer, ByVal pstrInstrumentType As String, ByVal pintMarketType As Integer, ByVal pstrTokenKey As String, ByVal pdblLots As Double, ByVal pblnIsNew As Boolean)
+        ApplyTickToRow(pstrPrice, pintRowIndex, "1", CStr(pintMarketType), pstrTokenKey, pdblLots, pblnIsNew)
+    End Sub
+
     Private Function ShowMessage(ByVal pobjOwner As IWin32Window, ByVal pstrText As String, ByVal pstrTitle As String, ByVal pstrHeading As String, ByVal pobjIcon As MessageBoxIcon) As DialogResult
         Return ShowMessages.ShowMessage(pobjOwner, pstrText, pstrTitle, pstrHeading, pobjIcon)
     End Function

@@ -5,6 +5,16 @@
 ''' </summary>
 Partial Public Class frmListNetPosition
 
+    ''' <summary>Builds the window and joins its handlers to the window's events.</summary>
+    Public Sub New()
+        InitializeComponent()
+        AddHandler Me.Closing, AddressOf frmListNetPosition_Closing
+        AddHandler Me.KeyDown, AddressOf frmListNetPosition_KeyDown
+        AddHandler Me.Activated, AddressOf frmListNetPosition_Activated
+        AddHandler Me.MdiChildActivate, AddressOf frmListNetPosition_MdiChildActivate
+        AddHandler Me.MouseEnter, AddressOf frmListNetPosition_MouseEnter
+    End Sub
+
     ''' <summary>
     ''' Brings the window forward and lists the positions; the third flag (read from memory) is
     ''' the trade-wise window's and has no use here.

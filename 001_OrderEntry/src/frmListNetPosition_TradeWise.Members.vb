@@ -5,6 +5,19 @@
 ''' </summary>
 Partial Public Class frmListNetPosition_TradeWise
 
+    ''' <summary>Builds the window and joins its handlers to the window's and its buttons' events.</summary>
+    Public Sub New()
+        InitializeComponent()
+        AddHandler Me.Load, AddressOf frmListNetPosition_TradeWise_Load
+        AddHandler Me.Closing, AddressOf frmListNetPosition_TradeWise_Closing
+        AddHandler Me.Closed, AddressOf frmListNetPosition_TradeWise_Closed
+        AddHandler Me.Activated, AddressOf frmListNetPosition_TradeWise_Activated
+        AddHandler Me.Deactivate, AddressOf frmListNetPosition_Deactivate
+        AddHandler Me.KeyDown, AddressOf frmListNetPosition_TradeWise_KeyDown
+        AddHandler btnRefresh.Click, AddressOf btnRefresh_Click
+        AddHandler btnClose.Click, AddressOf CloseList_Click
+    End Sub
+
     ''' <summary>
     ''' Sets the selection to the given account, exchange, market, segment and contract, then
     ''' lists the positions.

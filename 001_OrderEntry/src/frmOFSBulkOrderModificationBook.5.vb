@@ -543,7 +543,7 @@ Partial Public Class frmOFSBulkOrderModificationBook
                 strExchangeSymbol = CType(objOrderList, FasTradeListview.VirtualObjectListView).GetItemAt(intArrIndexArr(0), intExchangeSymbol).Trim()
                 strAction = CType(objOrderList, FasTradeListview.VirtualObjectListView).GetItemAt(intArrIndexArr(0), intActionColIndex).Trim()
                 strCurrentStatus = CType(objOrderList, FasTradeListview.VirtualObjectListView).GetItemAt(intArrIndexArr(0), intColIndeinitialStatus).Trim()
-                arrStrModifyOrdIndividual(0) = Constants.Order.OE_ID
+                arrStrModifyOrdIndividual(0) = Constants.Orders.OE_ID
                 arrStrModifyOrdIndividual(1) = Constants.General.MESSAGE_CHANGE
                 arrStrModifyOrdIndividualFlag(0) = strExchangeSymbol
 
@@ -596,7 +596,7 @@ Partial Public Class frmOFSBulkOrderModificationBook
                 strExchangeSymbol = CType(objOrderList, FasTradeListview.VirtualObjectListView).GetItemAt(intArrIndexArr(0), intExchangeSymbol).Trim()
                 strAction = CType(objOrderList, FasTradeListview.VirtualObjectListView).GetItemAt(intArrIndexArr(0), intActionColIndex).Trim()
                 strCurrentStatus = CType(objOrderList, FasTradeListview.VirtualObjectListView).GetItemAt(intArrIndexArr(0), intColIndeinitialStatus).Trim()
-                arrStrModifyOrdIndividual(0) = Constants.Order.OE_ID
+                arrStrModifyOrdIndividual(0) = Constants.Orders.OE_ID
                 arrStrModifyOrdIndividual(1) = Constants.General.MESSAGE_CHANGE
                 arrStrModifyOrdIndividualFlag(0) = strExchangeSymbol
 
@@ -648,7 +648,7 @@ Partial Public Class frmOFSBulkOrderModificationBook
                 strExchangeSymbol = CType(objOrderList, FasTradeListview.VirtualObjectListView).GetItemAt(intArrIndexArr(0), intExchangeSymbol).Trim()
                 strAction = CType(objOrderList, FasTradeListview.VirtualObjectListView).GetItemAt(intArrIndexArr(0), intActionColIndex).Trim()
                 strCurrentStatus = CType(objOrderList, FasTradeListview.VirtualObjectListView).GetItemAt(intArrIndexArr(0), intColIndeinitialStatus).Trim()
-                arrStrModifyOrdIndividual(0) = Constants.Order.OE_ID
+                arrStrModifyOrdIndividual(0) = Constants.Orders.OE_ID
                 arrStrModifyOrdIndividual(1) = Constants.General.MESSAGE_CHANGE
                 arrStrModifyOrdIndividualFlag(0) = strExchangeSymbol
 
@@ -728,9 +728,9 @@ Partial Public Class frmOFSBulkOrderModificationBook
                 ' With no id found, nothing is sent and no message is shown.
                 If Not String.IsNullOrEmpty(arrStrEditOrdIndividualVal(0)) Then
                     If BackOfficeApp Then
-                        strRecordId = SendRequestToBackOffice(Constants.Order.EDIT_SERVLET_NAME, arrStrEditOrdIndividual, arrStrEditOrdIndividualVal, False, Nothing, False, Constants.General.EMPTY_STRING)
+                        strRecordId = SendRequestToBackOffice(Constants.Orders.SERVLET_NAME_EDIT_ORDER, arrStrEditOrdIndividual, arrStrEditOrdIndividualVal, False, Nothing, False, Constants.General.EMPTY_STRING)
                     Else
-                        strRecordId = general.SendRequestToServer(Constants.Order.EDIT_SERVLET_NAME, arrStrEditOrdIndividual, arrStrEditOrdIndividualVal, False, Nothing, False, Constants.General.EMPTY_STRING)
+                        strRecordId = general.SendRequestToServer(Constants.Orders.SERVLET_NAME_EDIT_ORDER, arrStrEditOrdIndividual, arrStrEditOrdIndividualVal, False, Nothing, False, Constants.General.EMPTY_STRING)
                     End If
                     ' The reply is "flag|message". Any failure here, including a reply with no "|"
                     ' part, lands in the Catch and shows ORD_MODIFY_FAIL with the exception text.

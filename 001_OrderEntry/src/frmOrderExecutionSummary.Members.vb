@@ -80,6 +80,11 @@ Partial Class frmOrderExecutionSummary
                 Return modMDI.gobjUtilityScript
             End Get
         End Property
+        ''' <summary>True when the script is one of the exchange's scripts the program holds.</summary>
+        Public Shared Function IsScriptSubscribed(ByVal pstrExchangeId As String, ByVal pstrMarketId As String, ByVal pstrToken As String) As Boolean
+            If Not IsNumeric(pstrExchangeId) OrElse Not IsNumeric(pstrMarketId) OrElse Not IsNumeric(pstrToken) Then Return False
+            Return modMDI.gobjUtilityScript IsNot Nothing AndAlso modMDI.gobjUtilityScript.GetScript(CInt(pstrExchangeId), CLng(pstrToken), CInt(pstrMarketId)) IsNot Nothing
+        End Function
         Public Shared ReadOnly Property g_objLoginDetails() As UtilityLoginDetails
             Get
                 Return modMDI.gobjUtilityLoginDetails
@@ -283,6 +288,7 @@ Partial Class frmOrderExecutionSummary
         Public Const HEADER_GOOD_TILL_DATE As String = "FO_GOOD_TILL_DATE"
         Public Const HEADER_PARTICIPANTCODE As String = "FO_PARTICIPANTCODE"
         Public Const HEADER_TRADE_NUMBER As String = "FO_TRADE_NUMBER"
+        Public Const HEADER_LIMIT_RATE As String = "FO_LIMIT_RATE"
     End Class
 #End Region
 
@@ -375,6 +381,69 @@ Partial Class frmOrderExecutionSummary
     Private Sub ShowSum()
         UpdateTotalOrder()
     End Sub
+    ''' <summary>
+    ''' Stores the book's filters, which FindOrderSummary's records are checked against (slots: 0
+    ''' exchange, 1 account, 2 symbol, 3 expiry, 4 strike, 5 segment, 6 market, 7 option type).
+    ''' The search control already holds the names of the exchange, market and segment.
+    ''' </summary>
+    Public Sub OpenExecutedOrderBook(ByVal pstrBackOfficeId As String, ByVal pstrExchangeId As String, ByVal pstrMarketId As String, ByVal pstrSegmentId As String, ByVal pstrToken As String, ByVal pstrSymbol As String, ByVal pstrSeries As String, ByVal pstrInstrumentType As String, ByVal pstrExpiryDate As String, ByVal pstrStrikePrice As String, ByVal pstrOptionType As String, ByVal pstrBuySellIndicator As String, ByVal pstrIntraDay As String, ByVal pstrGroup As String, ByVal pstrBookType As String, ByVal pstrAggregate As String, ByVal pstrStatus As String, ByVal plngLongExpiryDate As Long, ByVal pobjRecordHelper As RecordSplitter.RecordHelper, ByVal pstrStartTime As String, ByVal pstrEndTime As String)
+        m_mstrFilter = New String() {ctlSearchControl.selectedExchange, pstrBackOfficeId, pstrSymbol, pstrExpiryDate, pstrStrikePrice, ctlSearchControl.selectedSegment, ctlSearchControl.selectedMarket, pstrOptionType}
+        m_arrStrFilter = m_mstrFilter
+    End Sub
+
+    ''' <summary>Shows the book with the filters it holds.</summary>
+    Public Sub OpenExecutedOrderBook()
+        Me.Show()
+        Me.Activate()
+        FindOrderSummary(False, False)
+    End Sub
+
+    ''' <summary>An order or trade message for the book: its rows are updated from the record.</summary>
+    Private Sub FindOrderSummaryandTradebook(ByVal pblnGetValuesFromControl As Boolean, ByVal pblnSetPrefix As Boolean, ByVal pstrOrdNum As String, ByVal pstrUsId As String, ByVal pstrExch As String, ByVal pstrToken As String, ByVal pstrTrdNum As String, ByVal pstrOrdTrnsCd As String, ByVal pobjRecordHelper As RecordSplitter.RecordHelper)
+        FindOrderSummary(False, False, pstrOrdNum, pstrOrdTrnsCd, lobjSpanOrderId:=pobjRecordHelper)
+    End Sub
+
+    ''' <summary>Applies a summary row built from a message to the list.</summary>
+    Private Sub UpdateListItems(ByVal pstrMessage As String, ByVal pstrOrderNumber As String, ByVal pstrQuantity As String, ByVal pobjRecordHelper As RecordSplitter.RecordHelper)
+        Dim lstrSymbol As String = String.Empty
+        If pobjRecordHelper IsNot Nothing Then lstrSymbol = pobjRecordHelper.getField(0, CInt(m_mobjOrderNameLocationMapColl(HEADER_SYMBOL)))
+        UpdateOrderExecution(pstrMessage, lstrSymbol, String.Empty, pobjRecordHelper)
+    End Sub
+
+    ''' <summary>Record 5 of a message as one record's text.</summary>
+    Private Function ReturnUpdateString(ByVal pobjRecordHelper As RecordSplitter.RecordHelper) As String
+        Return String.Join(RecordSplitter.Delimiters.FieldDelimiter, pobjRecordHelper.getRecord(5))
+    End Function
+
+    Private Sub RemoveEventHandlers()
+        RemoveHandler lstListView.ColumnResizePositionComplete, AddressOf ColumnResizePositionComplete
+    End Sub
+
+    ''' <summary>Selects the first row of the book.</summary>
+    Private Sub FindStartingItem(ByVal pblnFocus As Boolean)
+        If lstListView.GetItemCount > 0 Then lstListView.SetFocusNSelection(0, pblnFocus)
+    End Sub
+
+    Private Sub BuildGridDisplay()
+        lstListView.Refresh()
+    End Sub
+
+    Private Sub UpdateDummyTotal(ByVal pintRow As Integer, ByVal pblnAdd As Boolean)
+        UpdateTotalOrder()
+    End Sub
+
+    Private Sub CheckInsertDummyTotal()
+        UpdateTotalOrder()
+    End Sub
+
+    ''' <summary>The book shows every account's orders unless the account is another user's.</summary>
+    Private Function IsDisplayonlySelectedAcc(ByVal pstrUserId As String, ByVal pstrAccount As String) As Boolean
+        Return False
+    End Function
+
+    Private Function FetchNSaveToZALRORO(ByVal pstrUserId As String, ByVal pstrBackOfficeId As String) As Boolean
+        Return False
+    End Function
 #End Region
 
 End Class

@@ -1,4 +1,5 @@
 Imports GUI
+Imports Utilities
 Imports Utilities.UtilitiesModule
 Imports MainUI
 Imports SearchControl

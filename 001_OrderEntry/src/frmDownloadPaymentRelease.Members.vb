@@ -31,7 +31,7 @@ Partial Public Class frmDownloadPaymentRelease
 
     Friend Shared eFileSaved As Object
 
-    Friend Shared EFont As Object
+    Friend Const EFont As String = GUI.Constants.MY_FONT
 
     Friend Shared EFrmDownloadPaymentRelease As Object
 

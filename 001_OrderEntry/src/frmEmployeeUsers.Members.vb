@@ -39,4 +39,13 @@ Partial Public Class frmEmployeeUsers
 
     Friend Shared LoginMsgJ3 As Object
 
+    ''' <summary>A user in the screen's user lists (the group users screen's user item).</summary>
+    Friend Class strUSER
+        Inherits frmGroupUsers.RemoveSubUserGroup
+
+        Public Sub New(ByVal pstrId As String, ByVal pstrFirstName As String, ByVal pstrLastName As String, ByVal pstrLoginID As String, ByVal pstrBackOfficeID As String)
+            MyBase.New(pstrId, pstrFirstName, pstrLastName, pstrLoginID, pstrBackOfficeID)
+        End Sub
+    End Class
+
 End Class

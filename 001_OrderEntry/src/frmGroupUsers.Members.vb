@@ -17,7 +17,7 @@ Partial Public Class frmGroupUsers
 
     Friend Const ENTER_SEARCH_TEXT As String = "ENTER_SEARCH_TEXT"
 
-    Friend Const FIELD_NAME As String = "FIELD_NAME"
+    Friend Const FIELD_NAME As String = "DisplayName"
 
     Friend Const MAX_ROWS As String = "MAX_ROWS"
 
@@ -27,6 +27,32 @@ Partial Public Class frmGroupUsers
         Public Const BR_GROUP_ID As String = "BR_GROUP_ID"
         Public Const BR_MAX_ROWS As String = "BR_MAX_ROWS"
         Public Const BR_SUBUSER_GROUP As String = "BR_SUBUSER_GROUP"
+    End Class
+
+    ''' <summary>
+    ''' A user in the screen's user lists: its id, names, login id and back-office id, shown by its
+    ''' names.
+    ''' </summary>
+    Friend Class RemoveSubUserGroup
+        Public ReadOnly Property Id As String
+        Public ReadOnly Property FirstName As String
+        Public ReadOnly Property LastName As String
+        Public ReadOnly Property LoginID As String
+        Public ReadOnly Property BackOfficeID As String
+
+        Public Sub New(ByVal pstrId As String, ByVal pstrFirstName As String, ByVal pstrLastName As String, ByVal pstrLoginID As String, ByVal pstrBackOfficeID As String)
+            Id = pstrId
+            FirstName = pstrFirstName
+            LastName = pstrLastName
+            LoginID = pstrLoginID
+            BackOfficeID = pstrBackOfficeID
+        End Sub
+
+        Public ReadOnly Property DisplayName As String
+            Get
+                Return FirstName & " " & LastName
+            End Get
+        End Property
     End Class
 
 End Class

@@ -7,7 +7,20 @@ Partial Public Class frmSearchGroups
 
     Friend Const CANCEL_FLAG As String = "CANCEL_FLAG"
 
-    Friend Shared cTexts As Object
+    ''' <summary>The texts and names of the screen's controls (placeholders made from each name).</summary>
+    Friend NotInheritable Class cTexts
+        Public Const THE_FONT As String = GUI.Constants.MY_FONT
+        Public Const BTN_CANCEL As String = "BTN_CANCEL"
+        Public Const BTN_OK As String = "BTN_OK"
+        Public Const BTN_SEARCH As String = "BTN_SEARCH"
+        Public Const CANCEL_ As String = "CANCEL_"
+        Public Const EMPTY_TEXT As String = "EMPTY_TEXT"
+        Public Const FRM_NAME As String = "FRM_NAME"
+        Public Const LST_NAME As String = "LST_NAME"
+        Public Const OK_ As String = "OK_"
+        Public Const SRCH_STR As String = "SRCH_STR"
+        Public Const TXT_NAME As String = "TXT_NAME"
+    End Class
 
     Friend Const DELIMITER_STR As String = "DELIMITER_STR"
 

@@ -155,7 +155,6 @@ Partial Public Class frmUserSettings
     Friend WithEvents cmbUseDft_PC_AutoCancelTime_AftrForcedExit As New GUI.cmpCombobox
     Friend WithEvents cmbWFontFamily As New GUI.cmpCombobox
     Friend WithEvents cmdBuyColor As New GUI.cmpButton
-    Friend WithEvents cmdColorChanged As New GUI.cmpButton
     Friend WithEvents cmdColorMapping As New GUI.cmpButton
     Friend WithEvents cmdEditableButtonColor As New GUI.cmpButton
     Friend WithEvents cmdGridBackColor As New GUI.cmpButton
@@ -283,5 +282,16 @@ Partial Public Class frmUserSettings
     Friend WithEvents txtUserMktTime As New GUI.cmpTextbox
     Friend WithEvents txtWindowFont As New GUI.cmpTextbox
     Friend WithEvents txtWindowSample As New GUI.cmpTextbox
+
+    ''' <summary>
+    ''' The click of a colour button: the colour dialog opens on the button's colour, and the colour
+    ''' picked becomes the button's.
+    ''' </summary>
+    Private Sub cmdColorChanged(ByVal sender As Object, ByVal e As EventArgs)
+        If cdlgColorDialog Is Nothing Then cdlgColorDialog = New System.Windows.Forms.ColorDialog()
+        Dim objButton As Control = CType(sender, Control)
+        cdlgColorDialog.Color = objButton.BackColor
+        If cdlgColorDialog.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then objButton.BackColor = cdlgColorDialog.Color
+    End Sub
 
 End Class

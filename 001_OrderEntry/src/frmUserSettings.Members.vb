@@ -386,7 +386,7 @@ Partial Public Class frmUserSettings
 
     Friend Shared gstrSubUserId As Object
 
-    Friend Shared gv_strMsgBoardFont As Object
+    Friend Shared gv_strMsgBoardFont As String
 
     Friend Shared HideChartIndices As Object
 

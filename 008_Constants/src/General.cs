@@ -1033,7 +1033,6 @@ namespace Constants
         public const String NSE_CODE = "NSE_CODE";
         public const String NSE_FOW_VENDOR_CODE = "NSE_FOW_VENDOR_CODE";
         public const String NSE_VENDOR_CODE = "NSE_VENDOR_CODE";
-        public const String None = "None";
         public const String ORDI = "ORDI";
         public const String OUTSTANDING_REPORT = "OUTSTANDING_REPORT";
         public const String OrderBook = "OrderBook";

@@ -22,6 +22,8 @@ namespace Constants
         public static string f_FirstName = IxbeLix.SDKAlgo.Constants.UserBean.f_FirstName;
         public static string f_MiddleName = IxbeLix.SDKAlgo.Constants.UserBean.f_MiddleName;
         public static string f_LastName = IxbeLix.SDKAlgo.Constants.UserBean.f_LastName;
+        /// <summary>The member of a user item that the user lists show.</summary>
+        public static string f_DisplayName = "DisplayName";
         public static string f_MobileDecimal = IxbeLix.SDKAlgo.Constants.UserBean.f_MobileDecimal;
         public static string f_Email = IxbeLix.SDKAlgo.Constants.UserBean.f_Email;
         public static string f_BackOfficeId = IxbeLix.SDKAlgo.Constants.UserBean.f_BackOfficeId;

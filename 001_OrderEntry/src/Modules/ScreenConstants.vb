@@ -64,7 +64,7 @@ Namespace Constants
             Public Const INSTRUMENT_NAME As String = "INSTRUMENT_NAME"
             Public Const MODIFIED_BY As String = "MODIFIED_BY"
             Public Const MODIFIED_DATE As String = "MODIFIED_DATE"
-            Public Const OPERATOR As String = "OPERATOR"
+            Public Const [OPERATOR] As String = "OPERATOR"
             Public Const OPTION_TYPE As String = "OPTION_TYPE"
             Public Const PRICE_DETAIL_ID As String = "PRICE_DETAIL_ID"
             Public Const PRICE_ID As String = "PRICE_ID"

@@ -4,8 +4,5 @@
 ''' </summary>
 Partial Public Class frmAddBasketOrders
 
-    Friend WithEvents CheckBoxForeColorBlue As New GUI.cmpCheckbox
-    Friend WithEvents CheckBoxForeColorGreen As New GUI.cmpCheckbox
-    Friend WithEvents CheckBoxForeColorRed As New GUI.cmpCheckbox
 
 End Class

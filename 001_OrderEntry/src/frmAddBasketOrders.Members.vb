@@ -90,4 +90,9 @@ Partial Public Class frmAddBasketOrders
 
     Friend Shared Yes_Value As Object
 
+    ''' <summary>The red, green and blue parts of the intraday/delivery check box's text colour.</summary>
+    Friend Const CheckBoxForeColorRed As Byte = 0
+    Friend Const CheckBoxForeColorGreen As Byte = 0
+    Friend Const CheckBoxForeColorBlue As Byte = 0
+
 End Class

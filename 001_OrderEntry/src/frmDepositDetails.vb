@@ -173,10 +173,10 @@ Public Class frmDepositDetails
         Dim lstrRemainingBalance As String = CommonConstants.EMPTY_STRING
         Dim dblBalance As Double
         Try
-            If ctlFreeBalance.ListControl.Items.Count > 0 Then
-                lintRowIndex = ctlFreeBalance.ListControl.Items.Count - 1
+            If ctlFreeBalance.Items.Count > 0 Then
+                lintRowIndex = ctlFreeBalance.Items.Count - 1
             End If
-            lstrRemainingBalance = ctlFreeBalance.ListControl.Items.Item(lintRowIndex).SubItems(1).Text
+            lstrRemainingBalance = ctlFreeBalance.Items.Item(lintRowIndex).SubItems(1).Text
             If lstrRemainingBalance.Trim = CommonConstants.EMPTY_STRING AndAlso IsNumeric(lstrRemainingBalance) Then
                 dblBalance = CommonConstants.DOUBLE_ZERO
             Else

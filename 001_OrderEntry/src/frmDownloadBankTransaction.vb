@@ -52,13 +52,13 @@ Public Class frmDownloadBankTransaction
             _strParameterValue(BankTransParameters.UserId) = strSubUserBackOfficeId
             _strParameterName(BankTransParameters.StartTime) = StartTime
             If dtpStartDateTime.Checked Then
-                _strParameterValue(BankTransParameters.StartTime) = dtpStartDateTime.Value.ToString(DATEFORMAT)
+                _strParameterValue(BankTransParameters.StartTime) = dtpStartDateTime.Value.ToString(DateTimeFormat)
             Else
                 _strParameterValue(BankTransParameters.StartTime) = EMPTY_STRING
             End If
             _strParameterName(BankTransParameters.EndTime) = EndTime
             If dtpEndDateTime.Checked Then
-                _strParameterValue(BankTransParameters.EndTime) = dtpEndDateTime.Value.ToString(DATEFORMAT)
+                _strParameterValue(BankTransParameters.EndTime) = dtpEndDateTime.Value.ToString(DateTimeFormat)
             Else
                 _strParameterValue(BankTransParameters.EndTime) = EMPTY_STRING
             End If

@@ -31,4 +31,11 @@ Partial Public Class frmDownloadOrders
 
     Friend Shared UtilityClientProfile As Object
 
+    ''' <summary>The exchange and market tables of the session, which the screen reads as UtilityEMS (the program's one instance).</summary>
+    Private ReadOnly Property UtilityEMS As Utilities.UtilitiesHelper.UtilityEMS
+        Get
+            Return Utilities.UtilitiesHelper.UtilityEMS.GetInstance
+        End Get
+    End Property
+
 End Class

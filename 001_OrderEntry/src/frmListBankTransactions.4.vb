@@ -311,7 +311,7 @@ Partial Public Class frmListBankTransactions
         ' Only the first checked or selected row is acted on. Its status must equal NEGOTIATING
         ' after trimming, and the dialog receives the order number and the APPROVE action.
         Dim intColSymbol As Integer = lvwBankScrip.GetColumnIndex(Constants.OrderBean.ODno)
-        Dim intColStatus As Integer = lvwBankScrip.GetColumnIndex(Constants.OrderBean.status)
+        Dim intColStatus As Integer = lvwBankScrip.GetColumnIndex(Constants.OrderBean.f_Status)
         Dim intColSignId As Integer = lvwBankScrip.GetColumnIndex(Constants.OrderBean.SignId)
 
         ' All three columns must be present; GetColumnIndex returning -999 for any of them stops
@@ -381,7 +381,7 @@ Partial Public Class frmListBankTransactions
 
         ' Same flow as ApproveNegotiatingOrder, sending the REJECT action.
         Dim intColSymbol As Integer = lvwBankScrip.GetColumnIndex(Constants.OrderBean.ODno)
-        Dim intColStatus As Integer = lvwBankScrip.GetColumnIndex(Constants.OrderBean.status)
+        Dim intColStatus As Integer = lvwBankScrip.GetColumnIndex(Constants.OrderBean.f_Status)
         Dim intColSignId As Integer = lvwBankScrip.GetColumnIndex(Constants.OrderBean.SignId)
 
         If (intColSymbol <> -999 AndAlso intColStatus <> -999 AndAlso intColSignId <> -999) Then
@@ -445,7 +445,7 @@ Partial Public Class frmListBankTransactions
 
         ' Same flow as ApproveNegotiatingOrder, sending the CANCEL action.
         Dim intColSymbol As Integer = lvwBankScrip.GetColumnIndex(Constants.OrderBean.ODno)
-        Dim intColStatus As Integer = lvwBankScrip.GetColumnIndex(Constants.OrderBean.status)
+        Dim intColStatus As Integer = lvwBankScrip.GetColumnIndex(Constants.OrderBean.f_Status)
         Dim intColSignId As Integer = lvwBankScrip.GetColumnIndex(Constants.OrderBean.SignId)
 
         If (intColSymbol <> -999 AndAlso intColStatus <> -999 AndAlso intColSignId <> -999) Then

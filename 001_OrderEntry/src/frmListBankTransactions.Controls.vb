@@ -14,11 +14,11 @@ Partial Public Class frmListBankTransactions
     Friend WithEvents cmpCombobox3 As New GUI.cmpCombobox
     Friend WithEvents cmpLabel1 As New GUI.cmpLabel
     Friend WithEvents cmpPanel10 As New GUI.cmpPanel
-    Friend WithEvents cmpPanel11 As New GUI.cmpPanel
+    Friend WithEvents cmpPanel11 As New TableLayoutPanel
     Friend WithEvents cmpPanel14 As New GUI.cmpPanel
     Friend WithEvents cmpPanel3 As New GUI.cmpPanel
-    Friend WithEvents cmpTextbox8 As New GUI.cmpTextbox
-    Friend WithEvents grdList As New DataGridView
+    Friend WithEvents cmpTextbox8 As New GUI.cmpLabel
+    Friend WithEvents grdList As New InheritedList.InheritedVirtualListfast
     Friend WithEvents Label1 As New GUI.cmpLabel
     Friend WithEvents lblGrossAmount As New GUI.cmpLabel
     Friend WithEvents lblGrossQuantity As New GUI.cmpLabel
@@ -27,12 +27,12 @@ Partial Public Class frmListBankTransactions
     Friend WithEvents lblSortingInfo As New GUI.cmpLabel
     Friend WithEvents lblStatus As New GUI.cmpLabel
     Friend WithEvents lblTrnsStatus As New GUI.cmpLabel
-    Friend WithEvents lvBankTrans As New ListView
-    Friend WithEvents lvOrders As New ListView
-    Friend WithEvents lvTrades As New ListView
-    Friend WithEvents lvTransaction As New ListView
-    Friend WithEvents lvwBankScrip As New ListView
-    Friend WithEvents lvwScrips As New ListView
+    Friend WithEvents lvBankTrans As New InheritedList.InheritedVirtualListfast
+    Friend WithEvents lvOrders As New InheritedList.InheritedVirtualListfast
+    Friend WithEvents lvTrades As New InheritedList.InheritedVirtualListfast
+    Friend WithEvents lvTransaction As New InheritedList.InheritedVirtualListfast
+    Friend WithEvents lvwBankScrip As New InheritedList.InheritedVirtualListfast
+    Friend WithEvents lvwScrips As New InheritedList.InheritedVirtualListfast
     Friend WithEvents panel10 As New GUI.cmpPanel
     Friend WithEvents panel8 As New GUI.cmpPanel
     Friend WithEvents PanelBorder1 As New GUI.cmpPanel

@@ -196,4 +196,16 @@ Partial Public Class frmListBankTransactions
         Public Const PARAMTOTALQTY As String = "PARAMTOTALQTY"
     End Class
 
+    Private Delegate Sub FirstLoginDelegate(ByVal isFirstLogin As Boolean)
+    Private Delegate Sub VoidDelegate()
+
+End Class
+
+''' <summary>The colours of the screens' notices: the red, green and blue parts of each.</summary>
+Friend NotInheritable Class FormColors
+    Friend NotInheritable Class Palette
+        Public Const NoticeRed As Byte = 192
+        Public Const NoticeGreen As Byte = 0
+        Public Const NoticeBlue As Byte = 0
+    End Class
 End Class

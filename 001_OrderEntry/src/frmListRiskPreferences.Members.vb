@@ -3,10 +3,15 @@
 ''' </summary>
 Partial Public Class frmListRiskPreferences
 
-    Friend Shared gblnUseProfiles As Object
+    ''' <summary>Whether the user screens show the profile of a user (the session's flag of the profile screen).</summary>
+    Friend Shared ReadOnly Property gblnUseProfiles As Boolean
+        Get
+            Return 큕.퀭.퀚퀛
+        End Get
+    End Property
 
-    Friend Shared gstrZENRORIO_DEFAULT_FONT As Object
+    Friend Const gstrZENRORIO_DEFAULT_FONT As String = GUI.Constants.MY_FONT
 
-    Friend Shared gstrZENRORIO_RISK_PREFERENCES As Object
+    Friend Const gstrZENRORIO_RISK_PREFERENCES As String = "gstrZENRORIO_RISK_PREFERENCES"
 
 End Class

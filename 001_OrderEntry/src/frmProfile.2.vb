@@ -24,29 +24,29 @@ Partial Public Class frmProfile
 
 #Region " Functions "
     Private Sub SetupChildControls()
-        Me.퀑.GetParentForm = Me
-        Me.퀑.IsMdiChild = True
-        Me.퀑.ProfileVisible = Global.큕.퀭.퀚퀛
+        Me.ctlListTradingRights.GetParentForm = Me
+        Me.ctlListTradingRights.IsMdiChild = True
+        Me.ctlListTradingRights.ProfileVisible = Global.큕.퀭.퀚퀛
 
-        Me.큩.GetParentForm = Me
-        Me.큩.IsMdiChild = True
-        Me.큩.ProfileVisible = Global.큕.퀭.퀚퀛
+        Me.ctlListContractMargin.GetParentForm = Me
+        Me.ctlListContractMargin.IsMdiChild = True
+        Me.ctlListContractMargin.ProfileVisible = Global.큕.퀭.퀚퀛
 
-        Me.큢.GetParentForm = Me
-        Me.큢.IsMdiChild = True
-        Me.큢.ProfileVisible = Global.큕.퀭.퀚퀛
+        Me.ctlListRightLimits.GetParentForm = Me
+        Me.ctlListRightLimits.IsMdiChild = True
+        Me.ctlListRightLimits.ProfileVisible = Global.큕.퀭.퀚퀛
 
-        Me.큯.GetParentForm = Me
-        Me.큯.IsMdiChild = True
-        Me.큯.ProfileVisible = Global.큕.퀭.퀚퀛
+        Me.ctlListMarkToMarket.GetParentForm = Me
+        Me.ctlListMarkToMarket.IsMdiChild = True
+        Me.ctlListMarkToMarket.ProfileVisible = Global.큕.퀭.퀚퀛
 
-        Me.큵.GetParentForm = Me
-        ' Only 큵 also gets the server call and business layer. The others get parent, MDI flag and
+        Me.ctlUserConfigurationDetails.GetParentForm = Me
+        ' Only ctlUserConfigurationDetails also gets the server call and business layer. The others get parent, MDI flag and
         ' profile visibility.
-        Me.큵.GetDataFromServer = Global.큕.퀭.퀎퀱
-        Me.큵.BusinessLayer = Global.큕.퀭.퀚큙
-        Me.큵.IsMdiChild = True
-        Me.큵.ProfileVisible = Global.큕.퀭.퀚퀛
+        Me.ctlUserConfigurationDetails.GetDataFromServer = Global.큕.퀭.퀎퀱
+        Me.ctlUserConfigurationDetails.BusinessLayer = Global.큕.퀭.퀚큙
+        Me.ctlUserConfigurationDetails.IsMdiChild = True
+        Me.ctlUserConfigurationDetails.ProfileVisible = Global.큕.퀭.퀚퀛
     End Sub
 
     Private Sub frmProfile_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
@@ -54,27 +54,27 @@ Partial Public Class frmProfile
         Me.큊퀪 = False
         Me.큊퀊 = String.Empty
         Me.큊퀨 = String.Empty
-        Me.클.Text = String.Empty
-        Me.클.Focus()
+        Me.txtProfileName.Text = String.Empty
+        Me.txtProfileName.Focus()
 
-        Me.퀀.Enabled = False
+        Me.btnGetProfileDetails.Enabled = False
         EnableTabPages(False)
-        ' The form starts with nothing loaded: tabs disabled and, of these buttons, only 퀋
+        ' The form starts with nothing loaded: tabs disabled and, of these buttons, only btnAddProfile
         ' enabled.
-        Me.퀋.Enabled = True
-        Me.퀳.Enabled = False
-        Me.쿽.Enabled = False
-        Me.큔.Enabled = False
-        Me.큒.Enabled = False
-        Me.크.Enabled = False
+        Me.btnAddProfile.Enabled = True
+        Me.btnSaveProfile.Enabled = False
+        Me.btnFindProfiles.Enabled = False
+        Me.btnCancelProfile.Enabled = False
+        Me.txtPFName.Enabled = False
+        Me.txtPFDescription.Enabled = False
     End Sub
 
     Private Sub EnableTabPages(ByVal enable As Boolean)
-        Me.쿿.Enabled = enable
-        Me.큮.Enabled = enable
-        Me.퀉.Enabled = enable
-        Me.큦.Enabled = enable
-        Me.큁.Enabled = enable
+        Me.TabPageUserConfig.Enabled = enable
+        Me.TabPageTradingRights.Enabled = enable
+        Me.TabPageContractMargin.Enabled = enable
+        Me.TabPageMarkToMarket.Enabled = enable
+        Me.TabPageRightsLimits.Enabled = enable
 
     End Sub
 
@@ -128,8 +128,8 @@ Partial Public Class frmProfile
 
     Private Function IsValidInput() As Boolean
 
-        ' Both 큒 and 크 must be non-blank after trimming.
-        If Me.큒.Text.Trim() = String.Empty Or Me.크.Text.Trim() = String.Empty Then
+        ' Both txtPFName and txtPFDescription must be non-blank after trimming.
+        If Me.txtPFName.Text.Trim() = String.Empty Or Me.txtPFDescription.Text.Trim() = String.Empty Then
             Return False
         End If
 
@@ -139,18 +139,18 @@ Partial Public Class frmProfile
 
     Private Sub AddListColumns()
 
-        Me.큕.Columns.Clear()
+        Me.lstProfiles.Columns.Clear()
         ' Columns 0 and 2 have zero width, so only the name shows. The id and description stay on
         ' each item for lookups.
-        Me.큕.Columns.Add(a.fn.퀦퀡(), 0, HorizontalAlignment.Left)
-        Me.큕.Columns.Add(a.fn.퀦퀴(), (Me.큕.Width - 4), HorizontalAlignment.Left)
-        Me.큕.Columns.Add(a.fn.퀦큛(), 0, HorizontalAlignment.Left)
+        Me.lstProfiles.Columns.Add(a.fn.퀦퀡(), 0, HorizontalAlignment.Left)
+        Me.lstProfiles.Columns.Add(a.fn.퀦퀴(), (Me.lstProfiles.Width - 4), HorizontalAlignment.Left)
+        Me.lstProfiles.Columns.Add(a.fn.퀦큛(), 0, HorizontalAlignment.Left)
 
     End Sub
 
     Private Sub FillProfileList(ByRef records As RecordSplitter.RecordHelper)
-        Me.큕.SuspendLayout()
-        Me.큕.Items.Clear()
+        Me.lstProfiles.SuspendLayout()
+        Me.lstProfiles.Items.Clear()
         AddListColumns()
 
         Dim profileId, profileName, profileDescription As String
@@ -168,13 +168,13 @@ Partial Public Class frmProfile
                 profileId = records.getField(row, 0)
                 profileName = records.getField(row, 1)
                 profileDescription = records.getField(row, 2)
-                Me.큕.Items.Add(New ProfileItem(profileId, profileName, profileDescription))
+                Me.lstProfiles.Items.Add(New ProfileItem(profileId, profileName, profileDescription))
 
             Next
 
         End If
 
-        Me.큕.ResumeLayout()
+        Me.lstProfiles.ResumeLayout()
 
     End Sub
 
@@ -193,7 +193,7 @@ Partial Public Class frmProfile
         Me.Cursor = Cursors.WaitCursor
 
         names(0) = Constants.AccesscontrolConstants.PARAMPROFILENAME
-        values(0) = Me.클.Text.Trim()
+        values(0) = Me.txtProfileName.Text.Trim()
 
         Try
 
@@ -217,30 +217,30 @@ Partial Public Class frmProfile
                 Dim records As New RecordSplitter.RecordHelper(response)
                 FillProfileList(records)
 
-                If Me.큕.Items.Count > 0 Then
+                If Me.lstProfiles.Items.Count > 0 Then
 
-                    Me.퀀.Enabled = True
-                    Me.큕.Focus()
+                    Me.btnGetProfileDetails.Enabled = True
+                    Me.lstProfiles.Focus()
 
                 End If
 
             Else
 
                 MyMessage.Show(a.fn.퀦퀜(), Global.큕.퀭.쿾퀳, Me.Text, CustomDialogIcons.Information)
-                Me.큕.Items.Clear()
-                Me.퀀.Enabled = False
+                Me.lstProfiles.Items.Clear()
+                Me.btnGetProfileDetails.Enabled = False
 
             End If
 
         Else
 
-            Me.큕.Items.Clear()
+            Me.lstProfiles.Items.Clear()
 
         End If
 
         ' The search text is cleared after every search that reached the server, whether or not
         ' rows came back.
-        Me.클.Text = String.Empty
+        Me.txtProfileName.Text = String.Empty
         Me.Cursor = Cursors.Default
 
     End Sub
@@ -252,12 +252,12 @@ Partial Public Class frmProfile
         Dim item As ProfileItem
         Dim response As String = Nothing
 
-        If Me.큕.Items.Count <= 0 Then
+        If Me.lstProfiles.Items.Count <= 0 Then
 
             Exit Sub
 
         End If
-        If Me.큕.SelectedItems.Count <= 0 Then
+        If Me.lstProfiles.SelectedItems.Count <= 0 Then
 
             MyMessage.Show(a.fn.퀦큹(), Global.큕.퀭.쿾퀳, Me.Text, CustomDialogIcons.Information)
             Exit Sub
@@ -267,7 +267,7 @@ Partial Public Class frmProfile
         Me.Cursor = Cursors.WaitCursor
 
         ' Only the first selected item is viewed.
-        item = Me.큕.SelectedItems.Item(0)
+        item = Me.lstProfiles.SelectedItems.Item(0)
 
         names(0) = Constants.ProfileBean.f_Id
         values(0) = item.PFID
@@ -297,14 +297,14 @@ Partial Public Class frmProfile
             Me.큊퀨 = String.Empty
             Me.큊퀪 = False
             Me.큊퀢 = False
-            ClearTextBoxes(Me.퀨.Controls)
+            ClearTextBoxes(Me.pnlProfileDetails.Controls)
             Exit Sub
 
         End If
 
         Me.큊퀥 = New RecordSplitter.RecordHelper(response)
         EnableTabPages(True)
-        FillTextBoxes(Me.퀨)
+        FillTextBoxes(Me.pnlProfileDetails)
         ' 큊퀨 becomes the baseline the tab handlers compare the name box against.
         Me.큊퀊 = item.PFID
         Me.큊퀨 = item.PFName
@@ -313,9 +313,9 @@ Partial Public Class frmProfile
         ' This must stay after FillTextBoxes, which reads from 큊퀥.
         Me.큊퀥 = Nothing
 
-        Me.퀳.Enabled = True
-        Me.쿽.Enabled = True
-        Me.큔.Enabled = True
+        Me.btnSaveProfile.Enabled = True
+        Me.btnFindProfiles.Enabled = True
+        Me.btnCancelProfile.Enabled = True
 
         Me.Cursor = Cursors.Default
 
@@ -323,22 +323,22 @@ Partial Public Class frmProfile
 
     Private Sub OnNewProfile(ByVal sender As Object, ByVal e As EventArgs)
 
-        Me.큕.SelectedItems.Clear()
+        Me.lstProfiles.SelectedItems.Clear()
         Me.큊퀪 = True
         Me.큊퀢 = False
-        Me.크.Enabled = True
-        Me.큒.Enabled = True
-        Me.큒.Focus()
+        Me.txtPFDescription.Enabled = True
+        Me.txtPFName.Enabled = True
+        Me.txtPFName.Focus()
 
-        ClearTextBoxes(Me.퀨.Controls)
+        ClearTextBoxes(Me.pnlProfileDetails.Controls)
         Me.큊퀊 = String.Empty
         Me.큊퀨 = String.Empty
 
-        Me.퀳.Enabled = True
-        Me.쿽.Enabled = False
-        Me.퀋.Enabled = False
-        Me.큓.Enabled = False
-        Me.퀀.Enabled = False
+        Me.btnSaveProfile.Enabled = True
+        Me.btnFindProfiles.Enabled = False
+        Me.btnAddProfile.Enabled = False
+        Me.btnDeleteProfile.Enabled = False
+        Me.btnGetProfileDetails.Enabled = False
 
     End Sub
 
@@ -372,18 +372,18 @@ Partial Public Class frmProfile
                 ' An edit also sends id and row state, read from boxes that FillTextBoxes filled
                 ' when the profile was viewed.
                 names(2) = Constants.ProfileBean.f_Id
-                values(2) = Me.큅.Text.Trim()
+                values(2) = Me.txtPFID.Text.Trim()
 
                 names(3) = Constants.ProfileBean.f_RowState
-                values(3) = Me.큥.Text.Trim()
+                values(3) = Me.txtPFROWSTATE.Text.Trim()
 
             End If
 
             names(0) = Constants.ProfileBean.f_Name
-            values(0) = Me.큒.Text.Trim()
+            values(0) = Me.txtPFName.Text.Trim()
 
             names(1) = Constants.ProfileBean.f_Description
-            values(1) = Me.크.Text.Trim()
+            values(1) = Me.txtPFDescription.Text.Trim()
 
             Try
 
@@ -420,14 +420,14 @@ Partial Public Class frmProfile
                 If Me.큊퀪 Then
 
                     Me.큊퀢 = False
-                    ' Row 2 of the add response gives the new id in field 0 and the value for 큥 in
+                    ' Row 2 of the add response gives the new id in field 0 and the value for txtPFROWSTATE in
                     ' field 1. The profile is added to the list here, with no new search.
                     Me.큊퀊 = Me.큊퀥.getField(2, 0)
-                    Me.큥.Text = Me.큊퀥.getField(2, 1)
-                    EnableTextBoxes(Me.퀨.Controls, False)
-                    Me.퀳.Enabled = False
-                    Me.큊퀨 = Me.큒.Text.Trim()
-                    Me.큕.Items.Add(New ProfileItem(Me.큊퀊, Me.큒.Text.Trim(), Me.크.Text.Trim))
+                    Me.txtPFROWSTATE.Text = Me.큊퀥.getField(2, 1)
+                    EnableTextBoxes(Me.pnlProfileDetails.Controls, False)
+                    Me.btnSaveProfile.Enabled = False
+                    Me.큊퀨 = Me.txtPFName.Text.Trim()
+                    Me.lstProfiles.Items.Add(New ProfileItem(Me.큊퀊, Me.txtPFName.Text.Trim(), Me.txtPFDescription.Text.Trim))
 
                 Else
 
@@ -435,33 +435,33 @@ Partial Public Class frmProfile
                     ' the name box goes back to 큊퀨, so the tab checks see no pending rename.
                     If Me.큊퀥.numberOfFields(0) > 2 Then
 
-                        Me.큥.Text = Me.큊퀥.getField(2, 0)
+                        Me.txtPFROWSTATE.Text = Me.큊퀥.getField(2, 0)
 
                         ' Here we have to find the profile from the List which was selected
-                        For index As Integer = 0 To Me.큕.Items.Count - 1
+                        For index As Integer = 0 To Me.lstProfiles.Items.Count - 1
 
-                            Dim profile As ProfileItem = Me.큕.Items(index)
+                            Dim profile As ProfileItem = Me.lstProfiles.Items(index)
 
-                            If profile.PFID = Me.큅.Text.Trim Then
+                            If profile.PFID = Me.txtPFID.Text.Trim Then
 
-                                profile.PFName = Me.큒.Text.Trim()
-                                profile.PFDescription = Me.크.Text.Trim
+                                profile.PFName = Me.txtPFName.Text.Trim()
+                                profile.PFDescription = Me.txtPFDescription.Text.Trim
 
                                 ' ProfileItem setters change only its fields, so the shown
                                 ' subitems are written too. Subitem 1 is the name and 2 the
                                 ' description, as the constructor adds them.
-                                Me.큕.Items(index).SubItems.Item(1).Text = profile.PFName
-                                Me.큕.Items(index).SubItems.Item(2).Text = profile.PFDescription
+                                Me.lstProfiles.Items(index).SubItems.Item(1).Text = profile.PFName
+                                Me.lstProfiles.Items(index).SubItems.Item(2).Text = profile.PFDescription
 
                             End If
 
                         Next
 
-                        Me.큊퀨 = Me.큒.Text.Trim()
+                        Me.큊퀨 = Me.txtPFName.Text.Trim()
 
                     Else
 
-                        Me.큒.Text = Me.큊퀨
+                        Me.txtPFName.Text = Me.큊퀨
 
                     End If
 
@@ -472,21 +472,21 @@ Partial Public Class frmProfile
                 EnableTabPages(True)
                 Me.큊퀥 = Nothing
 
-                Me.퀋.Enabled = True
-                Me.쿽.Enabled = True
+                Me.btnAddProfile.Enabled = True
+                Me.btnFindProfiles.Enabled = True
 
             Else
 
                 MyMessage.Show(Me.큊퀥.getField(0, 1), Global.큕.퀭.쿾퀳, Me.Text, CustomDialogIcons.Information)
-                Me.퀋.Enabled = False
-                Me.쿽.Enabled = False
+                Me.btnAddProfile.Enabled = False
+                Me.btnFindProfiles.Enabled = False
 
             End If
 
             ' These are re-enabled whatever the save outcome.
-            Me.퀀.Enabled = True
-            Me.큓.Enabled = True
-            Me.클.Enabled = True
+            Me.btnGetProfileDetails.Enabled = True
+            Me.btnDeleteProfile.Enabled = True
+            Me.txtProfileName.Enabled = True
 
             Me.Cursor = Cursors.Default
 
@@ -501,7 +501,7 @@ Partial Public Class frmProfile
         Me.큊퀪 = False
         Me.큊퀢 = False
 
-        If Me.큕.SelectedItems.Count <= 0 Then
+        If Me.lstProfiles.SelectedItems.Count <= 0 Then
 
             MyMessage.Show(a.fn.퀦큹(), Global.큕.퀭.쿾퀳, Me.Text, CustomDialogIcons.Information)
             Exit Sub
@@ -509,7 +509,7 @@ Partial Public Class frmProfile
         End If
 
         Dim result As CustomDialogResults
-        Dim item As ProfileItem = Me.큕.SelectedItems.Item(0)
+        Dim item As ProfileItem = Me.lstProfiles.SelectedItems.Item(0)
 
         result = MyMessage.Show(a.fn.퀦퀝() & item.PFName, Global.큕.퀭.쿾퀳, Me.Text, CustomDialogButtons.YesNoCancel, CustomDialogIcons.Question)
 
@@ -545,22 +545,22 @@ Partial Public Class frmProfile
             Else
 
                 MyMessage.Show(Me.큊퀥.getField(0, 1), Global.큕.퀭.쿾퀳, Me.Text, CustomDialogIcons.Information)
-                Me.큕.Items.Remove(item)
+                Me.lstProfiles.Items.Remove(item)
 
             End If
 
-            If Me.큕.Items.Count > 0 Then
+            If Me.lstProfiles.Items.Count > 0 Then
 
-                Me.쿽.Enabled = True
+                Me.btnFindProfiles.Enabled = True
 
             End If
 
-            ClearTextBoxes(Me.퀨.Controls)
+            ClearTextBoxes(Me.pnlProfileDetails.Controls)
             EnableTabPages(False)
 
-            Me.퀳.Enabled = False
-            Me.큓.Enabled = True
-            Me.퀀.Enabled = True
+            Me.btnSaveProfile.Enabled = False
+            Me.btnDeleteProfile.Enabled = True
+            Me.btnGetProfileDetails.Enabled = True
             Me.Cursor = Cursors.Default
 
         End If
@@ -575,16 +575,16 @@ Partial Public Class frmProfile
         Me.큊퀊 = String.Empty
         Me.큊퀨 = String.Empty
 
-        Me.퀳.Enabled = False
+        Me.btnSaveProfile.Enabled = False
 
-        ClearTextBoxes(Me.퀨.Controls)
-        Me.큒.Enabled = False
-        Me.크.Enabled = False
+        ClearTextBoxes(Me.pnlProfileDetails.Controls)
+        Me.txtPFName.Enabled = False
+        Me.txtPFDescription.Enabled = False
 
-        Me.퀋.Enabled = True
-        Me.퀀.Enabled = True
-        Me.쿽.Enabled = True
-        Me.큓.Enabled = True
+        Me.btnAddProfile.Enabled = True
+        Me.btnGetProfileDetails.Enabled = True
+        Me.btnFindProfiles.Enabled = True
+        Me.btnDeleteProfile.Enabled = True
 
         EnableTabPages(False)
 
@@ -592,15 +592,15 @@ Partial Public Class frmProfile
 
     Private Sub OnProfileListDoubleClick(ByVal sender As Object, ByVal e As EventArgs)
 
-        If Me.큕.SelectedItems.Count = 0 Then
+        If Me.lstProfiles.SelectedItems.Count = 0 Then
 
             Exit Sub
 
         End If
 
-        ' PerformClick raises Click only when 퀀 can be selected, so this does nothing while 퀀 is
+        ' PerformClick raises Click only when btnGetProfileDetails can be selected, so this does nothing while btnGetProfileDetails is
         ' disabled.
-        Me.퀀.PerformClick()
+        Me.btnGetProfileDetails.PerformClick()
 
     End Sub
 
@@ -614,7 +614,7 @@ Partial Public Class frmProfile
 
     Private Sub ShowContractMarginTab()
 
-        If Me.큒.Text.Trim() <> Me.큊퀨 Then
+        If Me.txtPFName.Text.Trim() <> Me.큊퀨 Then
 
             Dim result As CustomDialogResults
             result = MyMessage.Show(a.fn.퀦퀠(), Global.큕.퀭.쿾퀳, Me.Text, CustomDialogButtons.YesNoCancel, CustomDialogIcons.Question)
@@ -623,7 +623,7 @@ Partial Public Class frmProfile
             ' return without touching the tab's control.
             If result = CustomDialogResults.Cancel Then
 
-                Me.큒.Text = Me.큊퀨
+                Me.txtPFName.Text = Me.큊퀨
 
             Else
 
@@ -639,17 +639,17 @@ Partial Public Class frmProfile
         ' serves a just-saved profile. If neither flag is set, the control is left unchanged.
         If Me.큊퀪 Then
 
-            Me.큩.ShowContractMargin = True
-            Me.큩.ProfileName = Me.큒.Text.Trim
-            Me.큩.ProfileId = Me.큊퀊
+            Me.ctlListContractMargin.ShowContractMargin = True
+            Me.ctlListContractMargin.ProfileName = Me.txtPFName.Text.Trim
+            Me.ctlListContractMargin.ProfileId = Me.큊퀊
 
         Else
 
             If Me.큊퀢 Then
 
-                Me.큩.ShowContractMargin = False
-                Me.큩.ProfileName = Me.큒.Text.Trim
-                Me.큩.ProfileId = Me.큊퀊
+                Me.ctlListContractMargin.ShowContractMargin = False
+                Me.ctlListContractMargin.ProfileName = Me.txtPFName.Text.Trim
+                Me.ctlListContractMargin.ProfileId = Me.큊퀊
 
             End If
 
@@ -661,14 +661,14 @@ Partial Public Class frmProfile
 
     Private Sub ShowRightsLimitsTab()
 
-        If Me.큒.Text.Trim() <> Me.큊퀨 Then
+        If Me.txtPFName.Text.Trim() <> Me.큊퀨 Then
 
             Dim result As CustomDialogResults
             result = MyMessage.Show(a.fn.퀦퀠(), Global.큕.퀭.쿾퀳, Me.Text, CustomDialogButtons.YesNoCancel, CustomDialogIcons.Question)
 
             If result = CustomDialogResults.Cancel Then
 
-                Me.큒.Text = Me.큊퀨
+                Me.txtPFName.Text = Me.큊퀨
 
             Else
 
@@ -682,17 +682,17 @@ Partial Public Class frmProfile
 
         If Me.큊퀪 Then
 
-            Me.큢.ShowRightsLimits = True
-            Me.큢.ProfileName = Me.큒.Text.Trim()
-            Me.큢.ProfileId = Me.큊퀊
+            Me.ctlListRightLimits.ShowRightsLimits = True
+            Me.ctlListRightLimits.ProfileName = Me.txtPFName.Text.Trim()
+            Me.ctlListRightLimits.ProfileId = Me.큊퀊
 
         Else
 
             If Me.큊퀢 Then
 
-                Me.큢.ShowRightsLimits = False
-                Me.큢.ProfileName = Me.큒.Text.Trim()
-                Me.큢.ProfileId = Me.큊퀊
+                Me.ctlListRightLimits.ShowRightsLimits = False
+                Me.ctlListRightLimits.ProfileName = Me.txtPFName.Text.Trim()
+                Me.ctlListRightLimits.ProfileId = Me.큊퀊
 
             End If
 
@@ -704,14 +704,14 @@ Partial Public Class frmProfile
 
     Private Sub ShowTradingRightsTab()
 
-        If Me.큒.Text.Trim() <> Me.큊퀨 Then
+        If Me.txtPFName.Text.Trim() <> Me.큊퀨 Then
 
             Dim result As CustomDialogResults
             result = MyMessage.Show(a.fn.퀦퀠(), Global.큕.퀭.쿾퀳, Me.Text, CustomDialogButtons.YesNoCancel, CustomDialogIcons.Question)
 
             If result = CustomDialogResults.Cancel Then
 
-                Me.큒.Text = Me.큊퀨
+                Me.txtPFName.Text = Me.큊퀨
 
             Else
 
@@ -725,16 +725,16 @@ Partial Public Class frmProfile
 
         If Me.큊퀪 Then
 
-            Me.퀑.ShowTradingRights = True
-            Me.퀑.ProfileName = Me.큒.Text.Trim()
-            Me.퀑.ProfileId = Me.큊퀊
+            Me.ctlListTradingRights.ShowTradingRights = True
+            Me.ctlListTradingRights.ProfileName = Me.txtPFName.Text.Trim()
+            Me.ctlListTradingRights.ProfileId = Me.큊퀊
 
         Else
             If Me.큊퀢 Then
 
-                Me.퀑.ShowTradingRights = False
-                Me.퀑.ProfileName = Me.큒.Text.Trim()
-                Me.퀑.ProfileId = Me.큊퀊
+                Me.ctlListTradingRights.ShowTradingRights = False
+                Me.ctlListTradingRights.ProfileName = Me.txtPFName.Text.Trim()
+                Me.ctlListTradingRights.ProfileId = Me.큊퀊
 
             End If
 
@@ -744,14 +744,14 @@ Partial Public Class frmProfile
 
     Private Sub ShowMarkToMarketTab()
 
-        If Me.큒.Text.Trim() <> Me.큊퀨 Then
+        If Me.txtPFName.Text.Trim() <> Me.큊퀨 Then
 
             Dim result As CustomDialogResults
             result = MyMessage.Show(a.fn.퀦퀠(), Global.큕.퀭.쿾퀳, Me.Text, CustomDialogButtons.YesNoCancel, CustomDialogIcons.Question)
 
             If result = CustomDialogResults.Cancel Then
 
-                Me.큒.Text = Me.큊퀨
+                Me.txtPFName.Text = Me.큊퀨
 
             Else
 
@@ -765,17 +765,17 @@ Partial Public Class frmProfile
 
         If Me.큊퀪 Then
 
-            Me.큯.ShowMarkToMarket = True
-            Me.큯.ProfileName = Me.큒.Text.Trim
-            Me.큯.ProfileId = Me.큊퀊
+            Me.ctlListMarkToMarket.ShowMarkToMarket = True
+            Me.ctlListMarkToMarket.ProfileName = Me.txtPFName.Text.Trim
+            Me.ctlListMarkToMarket.ProfileId = Me.큊퀊
 
         Else
 
             If Me.큊퀢 Then
 
-                Me.큯.ShowMarkToMarket = False
-                Me.큯.ProfileName = Me.큒.Text.Trim
-                Me.큯.ProfileId = Me.큊퀊
+                Me.ctlListMarkToMarket.ShowMarkToMarket = False
+                Me.ctlListMarkToMarket.ProfileName = Me.txtPFName.Text.Trim
+                Me.ctlListMarkToMarket.ProfileId = Me.큊퀊
 
             End If
 
@@ -787,14 +787,14 @@ Partial Public Class frmProfile
 
     Private Sub ShowUserConfigurationTab()
 
-        If Me.큒.Text.Trim() <> Me.큊퀨 Then
+        If Me.txtPFName.Text.Trim() <> Me.큊퀨 Then
 
             Dim result As CustomDialogResults
             result = MyMessage.Show(a.fn.퀦퀠(), Global.큕.퀭.쿾퀳, Me.Text, CustomDialogButtons.YesNoCancel, CustomDialogIcons.Question)
 
             If result = CustomDialogResults.Cancel Then
 
-                Me.큒.Text = Me.큊퀨
+                Me.txtPFName.Text = Me.큊퀨
 
             Else
 
@@ -806,47 +806,47 @@ Partial Public Class frmProfile
 
         ' Unlike the other tabs, this one takes 큊퀨 rather than the name box text and ignores 큊퀪
         ' and 큊퀢. It clears Id and UserId before loading.
-        Me.큵.Id = String.Empty
-        Me.큵.UserId = String.Empty
-        Me.큵.ProfileId = Me.큊퀊
-        Me.큵.ProfileName = Me.큊퀨
-        Me.큵.SetUserConfigurationDetails()
+        Me.ctlUserConfigurationDetails.Id = String.Empty
+        Me.ctlUserConfigurationDetails.UserId = String.Empty
+        Me.ctlUserConfigurationDetails.ProfileId = Me.큊퀊
+        Me.ctlUserConfigurationDetails.ProfileName = Me.큊퀨
+        Me.ctlUserConfigurationDetails.SetUserConfigurationDetails()
 
     End Sub
 
 
     Private Sub OnProfileListKey(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
 
-        If Me.큕.SelectedItems.Count = 0 Then
+        If Me.lstProfiles.SelectedItems.Count = 0 Then
 
             Exit Sub
 
         End If
 
         ' Any key event with a selection, arrow keys included, takes this path.
-        Me.퀀.PerformClick()
+        Me.btnGetProfileDetails.PerformClick()
 
     End Sub
 
     Private Sub OnTabSelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
 
-        If Me.퀞.SelectedTab Is Me.퀺 Then
+        If Me.TabProfile.SelectedTab Is Me.TabPageProfileDetails Then
 
             ShowGeneralTab()
 
-        ElseIf Me.퀞.SelectedTab Is Me.퀉 Then
+        ElseIf Me.TabProfile.SelectedTab Is Me.TabPageContractMargin Then
 
             ShowContractMarginTab()
 
-        ElseIf Me.퀞.SelectedTab Is Me.큁 Then
+        ElseIf Me.TabProfile.SelectedTab Is Me.TabPageRightsLimits Then
 
             ShowRightsLimitsTab()
 
-        ElseIf Me.퀞.SelectedTab Is Me.큮 Then
+        ElseIf Me.TabProfile.SelectedTab Is Me.TabPageTradingRights Then
 
             ShowTradingRightsTab()
 
-        ElseIf Me.퀞.SelectedTab Is Me.큦 Then
+        ElseIf Me.TabProfile.SelectedTab Is Me.TabPageMarkToMarket Then
 
             ShowMarkToMarketTab()
 
@@ -863,14 +863,14 @@ Partial Public Class frmProfile
         Me.Visible = False
         ' Detaching the handler keeps tab changes during close from running the tab handlers and
         ' their prompts.
-        RemoveHandler Me.퀞.SelectedIndexChanged, AddressOf OnTabSelectedIndexChanged
+        RemoveHandler Me.TabProfile.SelectedIndexChanged, AddressOf OnTabSelectedIndexChanged
 
     End Sub
 
     Private Sub OnDeleteButtonEnter(ByVal sender As Object, ByVal e As EventArgs)
 
-        ' 큓 is the accept button only while it has focus, so Enter triggers it only then.
-        Me.AcceptButton = 큓
+        ' btnDeleteProfile is the accept button only while it has focus, so Enter triggers it only then.
+        Me.AcceptButton = btnDeleteProfile
 
     End Sub
 

@@ -30,4 +30,13 @@ Partial Public Class frmSearchGroups
 
     Friend Const NO_GROUP_ERR_STR As String = "NO_GROUP_ERR_STR"
 
+    ''' <summary>A user that the search finds (the group users screen's user item).</summary>
+    Friend Class Users
+        Inherits frmGroupUsers.RemoveSubUserGroup
+
+        Public Sub New(ByVal pstrId As String, ByVal pstrFirstName As String, ByVal pstrLastName As String, ByVal pstrLoginID As String, ByVal pstrBackOfficeID As String)
+            MyBase.New(pstrId, pstrFirstName, pstrLastName, pstrLoginID, pstrBackOfficeID)
+        End Sub
+    End Class
+
 End Class

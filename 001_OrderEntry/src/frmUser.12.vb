@@ -527,7 +527,7 @@ Partial Public Class frmUser
                 lastName = _RecordHelper.getFieldByName(i, f_LastName)
                 Status = _RecordHelper.getFieldByName(i, f_Status)
                 loginId = _RecordHelper.getFieldByName(i, f_LoginId)
-                backOfficeId = _RecordHelper.getFieldByName(i, f_BackOfficeId)
+                backOfficeId = _RecordHelper.getFieldByName(i, UserBean.f_BackOfficeId)
                 mtmADMIN = _RecordHelper.getFieldByName(i, MTMPercentage.f_MTMADMIN)
                 ' This text box is overwritten on every row, so it ends up holding the last user's
                 ' value.

@@ -209,7 +209,10 @@ Partial Public Class frmUser
 
     Friend Shared exPrtptyCheckBox As Object
 
-    Friend Shared FontNameClass As Object
+    ''' <summary>The font of the profile names' labels, boxes and buttons.</summary>
+    Friend NotInheritable Class FontNameClass
+        Public Const fontName As String = GUI.Constants.MY_FONT
+    End Class
 
     Friend Shared Sub G_AttachGuiEvents(ByVal ParamArray args() As Object)
     End Sub
@@ -242,7 +245,10 @@ Partial Public Class frmUser
 
     Friend Shared IsMdiTheme As Object
 
-    Friend Shared LanguageTranslation As Object
+    ''' <summary>The screen's texts: the program's shared texts.</summary>
+    Friend NotInheritable Class LanguageTranslation
+        Inherits MarketWatch.Shared.LanguageTranslation
+    End Class
 
     Friend Shared LoggedInUser As Object
 
@@ -335,4 +341,54 @@ Partial Public Class frmUser
         Public Const PROFILE_PREFIX As String = "PROFILE_PREFIX"
     End Class
 
+
+    ''' <summary>
+    ''' A user row of the screen's user list: the id shows first, then the names, status, login id,
+    ''' back-office id and mark-to-market limit.
+    ''' </summary>
+    Friend Class lvUserItem
+        Inherits ListViewItem
+
+        Public ReadOnly Property Id As String
+        Public ReadOnly Property LoginId As String
+        Public ReadOnly Property BackOfficeId As String
+
+        Public Sub New(ByVal pstrId As String, ByVal pstrFirstName As String, ByVal pstrLastName As String, ByVal pstrStatus As String, ByVal pstrLoginId As String, ByVal pstrBackOfficeId As String, ByVal pstrMTMAdmin As String)
+            Id = pstrId
+            LoginId = pstrLoginId
+            BackOfficeId = pstrBackOfficeId
+            Me.Text = pstrId
+            Me.SubItems.Add(pstrFirstName)
+            Me.SubItems.Add(pstrLastName)
+            Me.SubItems.Add(pstrStatus)
+            Me.SubItems.Add(pstrLoginId)
+            Me.SubItems.Add(pstrBackOfficeId)
+            Me.SubItems.Add(pstrMTMAdmin)
+        End Sub
+    End Class
+
 End Class
+
+Namespace MarketWatch.Shared
+    ''' <summary>
+    ''' The texts that the user screens read by name (placeholders made from each name): message
+    ''' titles, check and confirmation messages.
+    ''' </summary>
+    Friend Class LanguageTranslation
+        Friend NotInheritable Class Common
+            Public Const LOGIN As String = "LOGIN"
+            Public Const ClearExpAutoCancelTrades As String = "ClearExpAutoCancelTrades"
+            Public Const ClearUpdateAndCancelTrades As String = "ClearUpdateAndCancelTrades"
+        End Class
+        Friend NotInheritable Class General
+            Public Const MustToCheck As String = "MustToCheck"
+            Public Const None As String = "None"
+            Public Const NoAutoCancel As String = "NoAutoCancel"
+            Public Const ExtFactAllowedIfSEBI As String = "ExtFactAllowedIfSEBI"
+            Public Const DifferentUserName As String = "DifferentUserName"
+        End Class
+        Friend NotInheritable Class Message
+            Public Const MTM_SAVED As String = "MTM_SAVED"
+        End Class
+    End Class
+End Namespace

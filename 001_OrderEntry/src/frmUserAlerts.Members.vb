@@ -34,25 +34,25 @@ Partial Public Class frmUserAlerts
         Return Nothing
     End Function
 
-    Friend Shared ctrlPricetxtBoxArbitrageIn As Object
+    Friend WithEvents ctrlPricetxtBoxArbitrageIn As New GUI.cmpTextbox
 
-    Friend Shared ctrlPricetxtBoxArbitrageOut As Object
+    Friend WithEvents ctrlPricetxtBoxArbitrageOut As New GUI.cmpTextbox
 
-    Friend Shared ctrlPricetxtBoxIndexIn As Object
+    Friend WithEvents ctrlPricetxtBoxIndexIn As New GUI.cmpTextbox
 
-    Friend Shared ctrlPriceTxtBoxIndexOut As Object
+    Friend WithEvents ctrlPriceTxtBoxIndexOut As New GUI.cmpTextbox
 
-    Friend Shared ctrlPricetxtBoxLowerCkt As Object
+    Friend WithEvents ctrlPricetxtBoxLowerCkt As New GUI.cmpTextbox
 
-    Friend Shared ctrlPricetxtBoxLtpChangeIn As Object
+    Friend WithEvents ctrlPricetxtBoxLtpChangeIn As New GUI.cmpTextbox
 
-    Friend Shared ctrlPricetxtBoxLtpChangeOut As Object
+    Friend WithEvents ctrlPricetxtBoxLtpChangeOut As New GUI.cmpTextbox
 
-    Friend Shared ctrlPriceTxtBoxLTPIn As Object
+    Friend WithEvents ctrlPriceTxtBoxLTPIn As New GUI.cmpTextbox
 
-    Friend Shared ctrlPriceTxtBoxLtpOut As Object
+    Friend WithEvents ctrlPriceTxtBoxLtpOut As New GUI.cmpTextbox
 
-    Friend Shared ctrlPricetxtBoxUpperCkt As Object
+    Friend WithEvents ctrlPricetxtBoxUpperCkt As New GUI.cmpTextbox
 
     Friend Shared dbCon As Object
 
@@ -62,8 +62,9 @@ Partial Public Class frmUserAlerts
         Return Nothing
     End Function
 
-    Friend Shared Sub EffectiveExpiryDateTime(ByVal ParamArray args() As Object)
-    End Sub
+    Friend Shared Function EffectiveExpiryDateTime(ByVal ParamArray args() As Object) As Object
+        Return Nothing
+    End Function
 
     Friend Shared ExchangeHelper As Object
 
@@ -79,8 +80,9 @@ Partial Public Class frmUserAlerts
         Return Nothing
     End Function
 
-    Friend Shared Sub GetAllSearchControl(ByVal ParamArray args() As Object)
-    End Sub
+    Friend Shared Function GetAllSearchControl(ByVal ParamArray args() As Object) As Object
+        Return Nothing
+    End Function
 
     Friend Shared Function GetAllSegments(ByVal ParamArray args() As Object) As Object
         Return Nothing

@@ -594,7 +594,7 @@ Partial Public Class frmUserSettings
 
     Friend Shared SortAscending As Object
 
-    Friend Shared strColorUserSettings As Object
+    Friend Shared strColorUserSettings As String
 
     Friend Shared strNOTIFICATION_CONTROL_NAME As Object
 
@@ -608,7 +608,7 @@ Partial Public Class frmUserSettings
 
     Friend Shared txtmaxqty As Object
 
-    Friend Shared TxtMessageCount As Object
+    Friend WithEvents TxtMessageCount As New GUI.cmpTextbox
 
     Friend Shared UCCon As Object
 

@@ -58,6 +58,7 @@ namespace Constants
         public const string f_MTMPID = "MTMPId";
         public const string f_MTMPPFID = "MTMPPFId";
         public const string f_MTMPUSId = "MTMPUSId";
+        public const string f_MTMADMIN = "MTMADMIN";
         public const string f_MTMPLevel = "MTMPLevel";
         public const string f_MTMPExchangeId = "MTMPExchangeId";
         public const string f_MTMPMarketId = "MTMPMarketId";

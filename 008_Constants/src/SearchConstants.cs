@@ -69,7 +69,7 @@ namespace Constants
         /// Names, codes and texts that the screens read from this class.
         /// </summary>
         public static string ADDITIONALDATAFLAG = "Y";
-        public static string BANK_TRANSACTION = "BANK_TRANSACTION";
+        public const string BANK_TRANSACTION = "BANK_TRANSACTION";
         public static string BANK_TRANSACTION_FILE_FOLDER = "BANK_TRANSACTION_FILE_FOLDER";
         public static string CMTYP_SC = "CMTYP_SC";
         public static string COLUMNNAME_BRANCHID = "COLUMNNAME_BRANCHID";

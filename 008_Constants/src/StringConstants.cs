@@ -12,4 +12,33 @@ public static class StringConstants
 	public const string MARKETABLE = "MARKETABLE";
 	public const string NON_MARKETABLE = "NON_MARKETABLE";
 	public const string MUTUAL_FUND = "MUTUAL_FUND";
+
+	// The user screens' texts and separators (the unfreeze OTP screen, the user settings).
+	public const string EMPTY_STRING = "";
+	public const string ONE = "1";
+	public const string PIPE = "|";
+	public const string APPLICATION_FONT_NAME = "Microsoft Sans Serif";
+	public const string APPLICATION_TITLE = "APPLICATION_TITLE";
+	public const string RESPONSE_ALERT = "RESPONSE_ALERT";
+
+	public static class IPOConstants
+	{
+		public const string BUTTON_RESEND = "BUTTON_RESEND";
+		public const string LBL_VERIFY = "LBL_VERIFY";
+		public const string LBL_OTP = "LBL_OTP";
+		public const string NAME_OTP_TEXT = "CmpOTPText";
+		public const string NAME_FRM_OTP_VERIFICATION = "frmUnfreezeOTPVerification";
+		public const string TITLE_OTP_VERIFICATION = "TITLE_OTP_VERIFICATION";
+	}
+
+	public static class UIControlNames
+	{
+		public const string BTN_REFRESH = "cmpBtnOTPResend";
+		public const string LBL_PWD = "CmpLabel1";
+	}
+
+	public static class ChangePwd
+	{
+		public const string BUTTON_OK = "cmpBtnOTPVerify";
+	}
 }

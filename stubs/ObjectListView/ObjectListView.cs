@@ -496,6 +496,13 @@ namespace FasTradeListview
             }
         }
 
+        /// <summary>The index of the first selected row, or -1; setting it selects that row alone.</summary>
+        public int SelectedIndex
+        {
+            get { return SelectedIndices.Count > 0 ? SelectedIndices[0] : -1; }
+            set { SelectedIndices.Clear(); if (value >= 0) SelectedIndices.Add(value); }
+        }
+
         public OLVListItem SelectedItem => SelectedIndices.Count > 0 ? GetItem(SelectedIndices[0]) : null;
 
         /// <summary>Selects (or unselects) the row and gives it the focus.</summary>

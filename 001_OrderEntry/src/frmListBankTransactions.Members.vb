@@ -115,7 +115,7 @@ Partial Public Class frmListBankTransactions
     Friend Shared Sub RefreshFooter(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Shared Sub RefreshScreen(ByVal sender As Object, ByVal e As EventArgs)
+    Friend Shared Sub RefreshScreen(ByVal pstrResponse As String)
     End Sub
 
     Friend Shared Sub RefreshSummary(ByVal ParamArray args() As Object)

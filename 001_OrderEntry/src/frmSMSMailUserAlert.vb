@@ -29,7 +29,7 @@ Partial Public Class frmSMSMailUserAlert
 
             fields(0) = Constants.General.VERSION
             fields(1) = Constants.FieldIDs.int_SubUser_BackOfficeID
-            values(0) = Common.Globals.LoginDetails.LoginKey
+            values(0) = Common.Globals.LoginDetails.LoginKeyValue
             values(1) = ctlBackofficeIdControl.SubUserBackOfficeId
 
             strMessage = GetDataFromServer(Constants.HTTPInterfaceID.ID_Get_SubUser_Notification, fields, values, False, Nothing, False, "")
@@ -107,7 +107,7 @@ Partial Public Class frmSMSMailUserAlert
             fields(6) = Constants.FieldIDs.bitSendUncompressOrderTransactionSMS
 
 
-            values(0) = Common.Globals.LoginDetails.LoginKey
+            values(0) = Common.Globals.LoginDetails.LoginKeyValue
             values(1) = ctlBackofficeIdControl.SubUserBackOfficeId
             If chkEndOfDayMail.Checked Then
                 values(2) = 1

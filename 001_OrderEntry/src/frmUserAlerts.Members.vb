@@ -182,4 +182,11 @@ Partial Public Class frmUserAlerts
 
     Friend Shared UserInfo As Object
 
+    ''' <summary>The scrip master of the session, which the screen reads as Script.</summary>
+    Private ReadOnly Property Script As Utilities.UtilitiesHelper.UtilityScript
+        Get
+            Return Utilities.UtilitiesHelper.UtilityScript.GetInstance
+        End Get
+    End Property
+
 End Class

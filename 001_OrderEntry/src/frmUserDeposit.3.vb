@@ -322,7 +322,7 @@ Partial Public Class frmUserDeposit
                             Else
                                 ' Only the row whose f_Id matches the record being edited sets the
                                 ' buttons, and the loop stops there.
-                                If Convert.ToString(m_Id) = m_Helper.getFieldByName(intLevel, f_Id) Then
+                                If Convert.ToString(m_Id) = m_Helper.getFieldByName(intLevel, UserDepositBean.f_Id) Then
 
                                     intDepositLevel = CInt(m_Helper.getFieldByName(intLevel, f_DepositLevel))
                                     ' A level of exactly 10 keeps the tens and digit from above, 1

@@ -62,7 +62,7 @@ Partial Public Class frmUserDeposit
     Friend WithEvents lblWithdrawalLimit As New GUI.cmpLabel
     Friend WithEvents lblWithdrawalLimitUS As New GUI.cmpLabel
     Friend WithEvents lstHidden As New ListBox
-    Friend WithEvents txtAssignedUser As New GUI.cmpTextbox
+    Friend WithEvents txtAssignedUser As New LoginBackOfficeIdControl.BackOffice
     Friend WithEvents txtBackOfficeId As New GUI.cmpTextbox
     Friend WithEvents txtHidden As New GUI.cmpTextbox
 

@@ -25,7 +25,7 @@ Partial Public Class frmUserDeposit
 
     Friend Shared Language As Object
 
-    Friend Shared Sub onResponseReturned(ByVal sender As Object, ByVal e As EventArgs)
+    Friend Shared Sub onResponseReturned(ByVal pstrResponse As String)
     End Sub
 
     Friend Shared Sub PopulateDisplay(ByVal ParamArray args() As Object)

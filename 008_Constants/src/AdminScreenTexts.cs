@@ -93,6 +93,8 @@ namespace Constants
         public const string DEALER_CERTIFICATE_WITHOUT_ID_Add = "AddDealerCertificate";
         public const string DEALER_CERTIFICATE_WITHOUT_ID_Modify = "EditDealerCertificate";
         public const string DEALER_CERTIFICATE_WITHOUT_PARAMS = "ListDealerCertificate";
+        public const string UI_VALIDATE_PASSWORD = "UI_VALIDATE_PASSWORD";
+        public const string UI_NEW_PASSWORD_SUBMIT = "UI_NEW_PASSWORD_SUBMIT";
     }
 
     public static partial class ASerror

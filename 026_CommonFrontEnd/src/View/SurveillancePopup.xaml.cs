@@ -21,7 +21,7 @@ namespace CommonFrontEnd.View
         {
             this.InitializeComponent();
             this.WindowStartupLocation = System.Windows.WindowStartupLocation.CenterScreen;
-            this.DataContext = new SurveillancePopUpViewModel(strMessage);
+            this.DataContext = new SurveillanceViewModel(strMessage);
             SourceInitialized += SettingSizeLocation;
             CommonFunctions.RemoveFromWindowsDict(Name);
             CommonFunctions.AddInWindowsDict(this);

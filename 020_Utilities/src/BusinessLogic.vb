@@ -36,7 +36,9 @@ End Class
 ''' <summary>One sub-user or client of the signed-in user.</summary>
 <Serializable()>
 Public Class UserDetails
-    Public Property UserId As Long
+    Public Property UserId As String
+    Public Property LoginId As String
+    Public Property BackOfficeId As String
 End Class
 
 ''' <summary>

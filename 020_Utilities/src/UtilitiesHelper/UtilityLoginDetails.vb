@@ -8,10 +8,12 @@ Namespace UtilitiesHelper
 
         Private Shared mobjInstance As UtilityLoginDetails
 
-        Public Shared Function GETInstance() As UtilityLoginDetails
-            If mobjInstance Is Nothing Then mobjInstance = New UtilityLoginDetails
-            Return mobjInstance
-        End Function
+        Public Shared ReadOnly Property GETInstance As UtilityLoginDetails
+            Get
+                If mobjInstance Is Nothing Then mobjInstance = New UtilityLoginDetails
+                Return mobjInstance
+            End Get
+        End Property
 
         Public Property UserId As Long
         Public Property UserLoginId As String
@@ -50,10 +52,12 @@ Namespace UtilitiesHelper
 
         Private Shared mobjInstance As UtilityConnParameters
 
-        Public Shared Function GetInstance() As UtilityConnParameters
-            If mobjInstance Is Nothing Then mobjInstance = New UtilityConnParameters
-            Return mobjInstance
-        End Function
+        Public Shared ReadOnly Property GetInstance As UtilityConnParameters
+            Get
+                If mobjInstance Is Nothing Then mobjInstance = New UtilityConnParameters
+                Return mobjInstance
+            End Get
+        End Property
 
         Public Property SERVER As String
         Public Property UserId As Long
@@ -67,6 +71,8 @@ Namespace UtilitiesHelper
         Public Property PROXYSOCKSPORT As String
         Public Property PROXYUSER As String
         Public Property PROXYPASSWORD As String
+        ''' <summary>Whether the requests to the servers are sent compressed.</summary>
+        Public Property CompressData As Boolean
 
     End Class
 End Namespace

@@ -84,7 +84,7 @@ namespace CommonFrontEnd.Common
                      
                         if (objFormKeyMapping != null)
                         {
-                            string strFunctionName = gobjKeyMapController.ActionMasterCollection.get_ActionMaster(objFormKeyMapping.ActionCode).FunctionName.ToString();
+                            string strFunctionName = gobjKeyMapController.ActionMasterCollection[objFormKeyMapping.ActionCode].FunctionName.ToString();
 
                             // This literal argument suffix is stripped before parsing, so entries
                             // stored as "Name(61,ApplicationRunningMode.LIVE)" resolve to the bare

@@ -1,6 +1,7 @@
 using System;
 using System.Windows.Controls;
 using Utilities;
+using UtilitiesHelper = Utilities.UtilitiesHelper;
 using Infrastructure;
 using System.Windows;
 

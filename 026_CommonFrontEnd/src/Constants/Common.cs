@@ -43,9 +43,10 @@ namespace CommonFrontEnd.Common
             public const string EX_ZALVITRO = "EX_ZALVITRO";
             public const string EX_NSE = "EX_NSE";
             public const string MKT_EGR = "MKT_EGR";
-            public const string EX_ZALVITRO_VALUE = "EX_ZALVITRO_VALUE";
-            public const string EX_NSE_VALUE = "EX_NSE_VALUE";
-            public const string MKT_EQUITY_VALUE = "MKT_EQUITY_VALUE";
+            // The exchange and market ids of Constants.General.
+            public const int EX_ZALVITRO_VALUE = 1;
+            public const int EX_NSE_VALUE = 2;
+            public const int MKT_EQUITY_VALUE = 1;
             public static class VNPropertyNameConstants
             {
                 public const string PROP_THEMEBRUSHCOLOR = "PROP_THEMEBRUSHCOLOR";

@@ -656,6 +656,15 @@ namespace CommonFrontEnd.ViewModel
     }
 
     /// <summary>
+    /// Texts of ClientBasketMapVM: the list action and row state, the empty text.
+    /// </summary>
+    public static class UtilitiesHelper
+    {
+        public const string LIST = "LIST";
+        public const string EMPTY_STRING = "";
+    }
+
+    /// <summary>
     /// The UserTypes values that LoginScreenVM uses.
     /// </summary>
     public enum UserTypes

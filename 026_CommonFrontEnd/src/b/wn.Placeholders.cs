@@ -1147,5 +1147,14 @@ namespace b
         public static string 싊쌑() => "wn싊쌑";
         public static string 쌉싃() => "wn쌉싃";
         public static string 쌢쌪() => "wn쌢쌪";
+        public static string 쌒쌘() => "wn쌒쌘";
+        public static string 쌒슩() => "wn쌒슩";
+        public static string 쌒쌔() => "wn쌒쌔";
+        public static string 쌒슧() => "wn쌒슧";
+        public static string 쌒싐() => "wn쌒싐";
+        public static string 쌒싛() => "wn쌒싛";
+        public static string 쌒쌈() => "wn쌒쌈";
+        public static string 식슥() => "wn식슥";
+        public static string 식싟() => "wn식싟";
     }
 }

@@ -81,7 +81,7 @@ Public Class UtilitiesTests
             Assert.Equal(75L, lobjContract.BoardLotQuantity)
             Assert.Equal(18500.0, lobjContract.DisplayStrikePrice)
             Assert.False(lobjContract.IsSpreadContract)
-            Assert.Equal(1240000000L, lobjScripts.GetLongExpiryDateForScript(2, "29-Apr-2019", 2))
+            Assert.Equal("1240000000", lobjScripts.GetLongExpiryDateForScript(2, "29-Apr-2019", 2))
             Assert.Equal("1850000", UtilityScript.GetActualStrikePrice("18500", 2))
 
             Assert.Null(lobjScripts.GetScript(2, 99999L, 2))

@@ -365,14 +365,56 @@ Namespace UtilitiesHelper
                     Select ContractBase.GetDisplayStrikePrice(CStr(pintMarketId), lstrStrike)).ToArray
         End Function
 
-        ''' <summary>The stored expiry date of a shown one, 0 when there is none.</summary>
-        Public Function GetLongExpiryDateForScript(ByVal pintExchangeId As Integer, ByVal pstrExpiryDate As String, ByVal pintMarketId As Integer) As Long
-            Dim lobjFields As MyContractFieldName = Fields(pintExchangeId, pintMarketId)
-            If lobjFields Is Nothing OrElse String.IsNullOrEmpty(pstrExpiryDate) Then Return 0
-            Dim lstrDates() As String = Distinct(pintExchangeId, pintMarketId, lobjFields.ExpiryDate, lobjFields.ExpiryDate, _
+        ''' <summary>
+        ''' The stored expiry date of a shown one, "0" when there is none. Callers give the market
+        ''' id as a number or as text (an empty one for none).
+        ''' </summary>
+        Public Function GetLongExpiryDateForScript(ByVal pintExchangeId As Integer, ByVal pstrExpiryDate As String, ByVal pobjMarketId As Object) As String
+            Dim lintMarketId As Integer = CInt(Val(pobjMarketId))
+            Dim lobjFields As MyContractFieldName = Fields(pintExchangeId, lintMarketId)
+            If lobjFields Is Nothing OrElse String.IsNullOrEmpty(pstrExpiryDate) Then Return "0"
+            Dim lstrDates() As String = Distinct(pintExchangeId, lintMarketId, lobjFields.ExpiryDate, lobjFields.ExpiryDate, _
                                                  lobjFields.DisplayExpiryDate, pstrExpiryDate.Trim)
-            If lstrDates.Length = 0 Then Return 0
-            Return CLng(Val(lstrDates(0)))
+            If lstrDates.Length = 0 Then Return "0"
+            Return CStr(CLng(Val(lstrDates(0))))
+        End Function
+
+        ''' <summary>The shown strike prices of one symbol, instrument and stored expiry date.</summary>
+        Public Function GetStrikePrices(ByVal pintExchangeId As Integer, ByVal pstrSymbol As String, ByVal pstrInstrumentName As String, _
+                                        ByVal plngExpiryDate As Long, ByVal pintMarketId As Integer, ByVal pblnUnused As Boolean) As String()
+            Return GetStrikePrices(pintExchangeId, pstrSymbol, pstrInstrumentName, GetStringExpiryDate(pintExchangeId, plngExpiryDate, pintMarketId), pintMarketId, pblnUnused)
+        End Function
+
+        ''' <summary>The option types of one symbol, instrument and stored expiry date.</summary>
+        Public Function GetOptionTypes(ByVal pstrExchangeId As String, ByVal pstrSymbol As String, ByVal pstrInstrumentName As String, _
+                                       ByVal plngExpiryDate As Long, ByVal pstrMarketId As String, ByVal pblnUnused As Boolean) As String()
+            Dim lintExchangeId As Integer = CInt(Val(pstrExchangeId))
+            Dim lintMarketId As Integer = CInt(Val(pstrMarketId))
+            Dim lobjFields As MyContractFieldName = Fields(lintExchangeId, lintMarketId)
+            If lobjFields Is Nothing Then Return New String() {}
+            Return Distinct(lintExchangeId, lintMarketId, lobjFields.OptionType, lobjFields.OptionType, _
+                            lobjFields.Symbol, NullIfEmpty(pstrSymbol), lobjFields.InstrumentName, NullIfEmpty(pstrInstrumentName), _
+                            lobjFields.ExpiryDate, If(plngExpiryDate = 0, Nothing, CObj(plngExpiryDate)))
+        End Function
+
+        ''' <summary>
+        ''' The equity security of an exchange that has the given ISIN (the same company's security
+        ''' on the other exchange), Nothing when there is none.
+        ''' </summary>
+        Public Function GetSecurityWithISIN_No(ByVal pstrExchangeId As String, ByVal pstrISIN As String, ByVal pstrSymbol As String, _
+                                               ByVal pblnUnused As Boolean, ByVal pstrSettlementType As String) As IScript
+            Dim lintExchangeId As Integer = CInt(Val(pstrExchangeId))
+            Dim lintMarketId As Integer = CInt(Constants.General.MKT_EQUITY_VALUE)
+            Dim lobjFields As MyContractFieldName = Fields(lintExchangeId, lintMarketId)
+            If lobjFields Is Nothing OrElse String.IsNullOrEmpty(pstrISIN) Then Return Nothing
+            Try
+                Dim lobjTable As DataTable = Query("SELECT *", lobjFields, Nothing, "ISIN", pstrISIN.Trim)
+                If lobjTable.Rows.Count = 0 Then Return Nothing
+                Return MakeScript(lobjTable.Rows(0), lobjFields, lintExchangeId, lintMarketId)
+            Catch ex As Exception
+                Logger.WriteLog("UtilityScript.GetSecurityWithISIN_No: " & ex.Message)
+                Return Nothing
+            End Try
         End Function
 
         ''' <summary>The shown expiry date of a stored one, an empty text when there is none.</summary>

@@ -55,7 +55,7 @@ namespace CommonFrontEnd
         public const string FIX_REQD_CURRENCY_STRING = "FIX REQD currency";
         public const string EX_ZALVITRO = "EX_ZALVITRO";
         public const string SENDSELECTIONCHNAGEDMESSAGE = "Send selection chnage d";
-        public const int DATEFMT_FOR_SEARCH = 1;
+        public const string DATEFMT_FOR_SEARCH = "1";
         public const string HIPHEN = "H ip h en";
         public const string TOKEN_FORMAT = "Token format";
         public const string CLOSE_PAARANTHESES = "Close pa ar an the ses";

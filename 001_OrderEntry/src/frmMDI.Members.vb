@@ -40,6 +40,7 @@ Partial Public Class frmMDI
     Private Const IS_USE_EDIT_QUANTITY_IN_MARKETWATCH As String = "IS_USE_EDIT_QUANTITY_IN_MARKETWATCH"
     Private Const MAX_VALUE_LIMIT As String = "MAX_VALUE_LIMIT"
     Private Const PASSWORD_MESSAGE_BOX As String = "PASSWORD_MESSAGE_BOX"
+    Private Const CHANGEPASSWORD As String = "CHANGEPASSWORD"
     Private Const TOUCHLINE_ON_STARTUP As String = "TOUCHLINE_ON_STARTUP"
     Private Const BLOOMBERG_ON_STARTUP As String = "BLOOMBERG_ON_STARTUP"
     Private Const SEGMENTVALUES As String = "SEGMENTVALUES"
@@ -89,8 +90,8 @@ Partial Public Class frmMDI
     Private Const APP_NSE_EQT As String = "NSE"
     Private Const MULTI_LEG_FORM As String = "frmMultiLegMW"
     Private Const NIMBLE As String = "Nimble"
-    Private ReadOnly NSE_INSTRUMENT_TYPES As String() = {"FUTIDX", "FUTSTK", "OPTIDX", "OPTSTK", "FUTCUR", "OPTCUR"}
-    Private ReadOnly NCDEX_INSTRUMENT_TYPES As String() = {"FUTCOM", "OPTFUT"}
+    Private Shared ReadOnly NSE_INSTRUMENT_TYPES As String() = {"FUTIDX", "FUTSTK", "OPTIDX", "OPTSTK", "FUTCUR", "OPTCUR"}
+    Private Shared ReadOnly NCDEX_INSTRUMENT_TYPES As String() = {"FUTCOM", "OPTFUT"}
     Private Const MESSAGE_ALTERNATE_SECURITIES_TEXT As String = "ALTERNATE SECURITIES"
     Private Const BROADCAST_SHORT_STATUS_TXTQUOTESERVICE As String = "OPENINDEX|"
     Private Const BROADCAST_SHORT_STATUS_TXTQUOTESERVICESTOP As String = "CLOSEINDEX|"
@@ -253,7 +254,12 @@ Partial Public Class frmMDI
             Return pnlIndexInfo
         End Get
     End Property
-    Private ReadOnly Property GetIndicesPanel As Panel
+    Friend ReadOnly Property GetIndicesPanel As Panel
+        Get
+            Return pnlIndices
+        End Get
+    End Property
+    Friend ReadOnly Property pnlIndicesContainer As Panel
         Get
             Return pnlIndices
         End Get
@@ -462,11 +468,16 @@ Partial Public Class frmMDI
     End Property
     Private frmOBRMS As frmUserMarginDetail
     Private gblnEnableOB_AlertModule As Boolean
-    Private ScriptHost As Object
-    Private ScriptHostMode As Object
-    Private IsMessageThreadStopped As Boolean
-    Private MessageThread As Threading.Thread
-    Private MessageQueue As Object
+    ''' <summary>The script host and message pump of ProcessMessageQueue, which it reaches through the class.</summary>
+    Private Shared ScriptHost As Object
+    Private Shared ScriptHostMode As Object
+    Private Shared IsMessageThreadStopped As Boolean
+    Private Shared MessageThread As Threading.Thread
+    Private Shared MessageQueue As Object
+    ''' <summary>A queued message is handled as one that arrived from the broadcast socket.</summary>
+    Private Shared Sub ProcessIncomingMessage(ByVal pstrMessage As String)
+        gfrmMDIMain.BroadcastMessageReceived(gfrmMDIMain, New SocketConnection.MessageArrivedEventArgs(pstrMessage))
+    End Sub
     Private ExWm_Seperator As Object
     Private gobjConsolidatedMBP As Object
     Private gobjMWIndicesAlerts As Object
@@ -550,8 +561,8 @@ Partial Public Class frmMDI
     Private gblnShowMBPWindow As Boolean
     Private gobjOrderTickerPriceThread As Object
     Private gblnOpenReportsInTabs As Boolean
-    Private SpotRateURL As Object
-    Private ChromeExecName As Object
+    Private Shared SpotRateURL As Object
+    Private Shared ChromeExecName As Object
     Private intSgt As Integer
     Private ExerciseInvalid As Object
     Private strAppName As String
@@ -561,8 +572,8 @@ Partial Public Class frmMDI
     Private ConstSelectCommand As Object
     Private constNoDatabaseError As Object
     Private constMessageError As Object
-    Private ConstInsertCommand As Object
-    Private ConstValuesCommand As Object
+    Private Const ConstInsertCommand As String = "INSERT INTO "
+    Private Const ConstValuesCommand As String = ") VALUES ("
     Private DBFileSIZETABLE As Object
     Private ConstCreateCommand As Object
     Private ConstInitialCommand As Object
@@ -576,7 +587,12 @@ Partial Public Class frmMDI
     Private constNoLatestVersionAvailWantToUpgrade As Object
     Private constNoLatestVersionAvailToUpgrade As Object
     Private constMessageInformation As Object
-    Private gstrCurrSvrDetails As String
+    ''' <summary>The server and proxy of this session, which the upgrade passes to the updater.</summary>
+    Private ReadOnly Property gstrCurrSvrDetails As Utilities.UtilitiesHelper.UtilityConnParameters
+        Get
+            Return gobjUtilityConnParameters
+        End Get
+    End Property
     Private constSecureHTTPS As Object
     Private constHTTP As Object
     Private gstrUserID As String
@@ -803,6 +819,12 @@ Partial Public Class frmMDI
     Private lblClientsDownload As New Label() With {.Visible = False}
     Private pbMasterDownload As Control = New ProgressBar() With {.Visible = False, .Style = ProgressBarStyle.Marquee}
     Private lblMasterDownload As New Label() With {.Visible = False}
+    ''' <summary>The main window's data area, above which the order panels place themselves.</summary>
+    Friend ReadOnly Property tlpAM As TableLayoutPanel
+        Get
+            Return PnlDataMain
+        End Get
+    End Property
     ''' <summary>The ribbon menu under the names the load and the menu set-up use.</summary>
     Private ReadOnly Property mainRibbon As WPFMyMenuUserControl.UserControl1
         Get
@@ -826,6 +848,17 @@ Partial Public Class frmMDI
     Private speechEngine As System.Speech.Synthesis.SpeechSynthesizer
     Private messageTicker As Object
     Private stsMain As Object
+    ''' <summary>The strip the trade ticker runs on and the status bar, of which one is shown.</summary>
+    Friend ReadOnly Property sbarTradeTicker As Object
+        Get
+            Return stsMain
+        End Get
+    End Property
+    Friend ReadOnly Property sbarStatus As StatusStrip
+        Get
+            Return statusStrip1
+        End Get
+    End Property
     Private exchangeReportNameTextWidth As Object
     Private exchangeReportNameTextHeight As Object
     Private isMainFormLoaded As Object

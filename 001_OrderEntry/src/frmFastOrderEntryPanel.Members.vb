@@ -402,4 +402,26 @@ Partial Class frmFastOrderEntryPanel
     ''' <summary>The decimal point that a typed price gets when it has none.</summary>
     Friend Const [DECIMAL] As String = "."
 
+    ''' <summary>
+    ''' The market watch as the fast entry's checks read it: the broadcast quotes, and its message
+    ''' texts, which are not in the tree (each is a placeholder made from its own name).
+    ''' </summary>
+    Private NotInheritable Class MarketWatch
+        Public Shared ReadOnly Property MarketWatchHash As MarketQuotes
+            Get
+                Return MarketQuotes.Instance
+            End Get
+        End Property
+        Friend NotInheritable Class LanguageConstants
+            Public Const MsgEmptyBackOfficeID As String = "MsgEmptyBackOfficeID"
+            Public Const MsgErrInSelectingPriceCash As String = "MsgErrInSelectingPriceCash"
+            Public Const MsgErrInSelectingPriceContract As String = "MsgErrInSelectingPriceContract"
+            Public Const MsgErrInverifyingCashOrder As String = "MsgErrInverifyingCashOrder"
+            Public Const MsgQtyMulBlot As String = "MsgQtyMulBlot"
+            Public Const MsgTokenNotValid As String = "MsgTokenNotValid"
+            Public Const MsgValidVolume As String = "MsgValidVolume"
+            Public Const MsgVolume As String = "MsgVolume"
+        End Class
+    End Class
+
 End Class

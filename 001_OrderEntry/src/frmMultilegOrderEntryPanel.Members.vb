@@ -17,10 +17,10 @@ Partial Class frmMultilegOrderEntryPanel
 
     Friend WithEvents btnbrowse As New GUI.cmpTextbox
 
-    Friend Sub btnbrowse_Click_WhenSelectFromWatch(ByVal sender As Object, ByVal e As EventArgs)
+    Friend Sub btnbrowse_Click_WhenSelectFromWatch(Optional ByVal sender As Object = Nothing, Optional ByVal e As EventArgs = Nothing)
     End Sub
 
-    Friend Sub btnbrowse_Click_WhenSelectFromWatchCash(ByVal sender As Object, ByVal e As EventArgs)
+    Friend Sub btnbrowse_Click_WhenSelectFromWatchCash(Optional ByVal sender As Object = Nothing, Optional ByVal e As EventArgs = Nothing)
     End Sub
 
     ''' <summary>
@@ -86,7 +86,11 @@ Partial Class frmMultilegOrderEntryPanel
     End Sub
 
     Friend NotInheritable Class CmpFormH
-        Public Const CurrentUser As String = "CurrentUser"
+        Public Shared ReadOnly Property CurrentUser As Utilities.UtilitiesHelper.UtilityLoginDetails
+            Get
+                Return Utilities.UtilitiesHelper.UtilityLoginDetails.GETInstance
+            End Get
+        End Property
         Public Shared intSelectedUserToken As Object
         Public Shared objExchangeFactory As Object
     End Class
@@ -102,7 +106,7 @@ Partial Class frmMultilegOrderEntryPanel
 
     Friend WithEvents DrpExchange As New GUI.cmpCombobox
 
-    Friend Sub DrpExchange_SelectedValueChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Friend Sub DrpExchange_SelectedValueChanged(Optional ByVal sender As Object = Nothing, Optional ByVal e As EventArgs = Nothing)
     End Sub
 
     Friend WithEvents DrpParticipantCode As New GUI.cmpTextbox
@@ -167,7 +171,7 @@ Partial Class frmMultilegOrderEntryPanel
 
     Friend Const GT300 As String = "GT300"
 
-    Friend Sub HTTPResponseReturned(ByVal sender As Object, ByVal e As EventArgs)
+    Friend Sub HTTPResponseReturned(ByVal pstrResponse As String)
     End Sub
 
     Friend NotInheritable Class Language
@@ -306,7 +310,7 @@ Partial Class frmMultilegOrderEntryPanel
     Friend Sub ShowFormMessage(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing, Optional ByVal p4 As Object = Nothing, Optional ByVal p5 As Object = Nothing)
     End Sub
 
-    Friend Const SkipForeColorOverride As String = "SkipForeColorOverride"
+    Friend SkipForeColorOverride As Boolean
 
     ''' <summary>
     ''' The texts of the panel's client-code list. The table's text is not in the tree: each member

@@ -36,7 +36,8 @@ Partial Class frmListMarketWatch
 
     Friend goHshUserDefinedMW As New ArrayList
 
-    Friend Shared goMarketWatchCol As Object() = New Object(99) {}
+    ''' <summary>The open market watch windows.</summary>
+    Friend Shared goMarketWatchCol As New ArrayList
 
     Friend Shared goUserBean As Object
 

@@ -16,7 +16,12 @@ Partial Class frmModifyAuction
 
     Friend Const CLIENT_ORDER As String = "CLIENT_ORDER"
 
-    Friend ExchangeBean As Object
+    ''' <summary>The exchange tables.</summary>
+    Friend ReadOnly Property ExchangeBean As Utilities.UtilitiesHelper.UtilityEMS
+        Get
+            Return Utilities.UtilitiesHelper.UtilityEMS.GetInstance
+        End Get
+    End Property
 
     Friend Const INSERT_SUCCESS As String = "INSERT_SUCCESS"
 
@@ -24,9 +29,9 @@ Partial Class frmModifyAuction
 
     Friend IsAuctionTakeProClientOn As Boolean
 
-    Friend Const LoginLiveSetting_IsProClient As String = "LoginLiveSetting_IsProClient"
+    Friend LoginLiveSetting_IsProClient As Boolean
 
-    Friend Const LoginLiveSetting_ShowChkProClientCheckBox As String = "LoginLiveSetting_ShowChkProClientCheckBox"
+    Friend LoginLiveSetting_ShowChkProClientCheckBox As Boolean
 
     Friend Const LoginUserId As String = "LoginUserId"
 
@@ -37,5 +42,13 @@ Partial Class frmModifyAuction
     Friend Const PRO_ORDER As String = "PRO_ORDER"
 
     Friend Const SUBUSER_PRO_CLIENT_CHECK As String = "SUBUSER_PRO_CLIENT_CHECK"
+
+    ''' <summary>
+    ''' Sends a request to a servlet of the application server and returns its reply: the main
+    ''' window's GetDataFromServer, under the name this window calls it by.
+    ''' </summary>
+    Friend Overloads Function GetValue(ByVal pstrServlet As String, ByVal pstrParameters() As String, ByVal pstrValues() As String, ByVal pblnSecure As Boolean, ByVal pobjDelegate As [Delegate], ByVal pblnIsOrderBook As Boolean, ByVal pstrOrderNumber As String) As String
+        Return modMDI.GetDataFromServer(pstrServlet, pstrParameters, pstrValues, pblnSecure, pobjDelegate, pblnIsOrderBook, pstrOrderNumber)
+    End Function
 
 End Class

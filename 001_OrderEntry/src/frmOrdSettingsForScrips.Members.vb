@@ -64,8 +64,14 @@ Partial Class frmOrdSettingsForScrips
 
     Friend strVerticalBar As String = String.Empty
 
-    Friend UtilityFillScript As Object() = New Object(99) {}
+    ''' <summary>The contract chosen in the selector, from the scrip tables of the exchange.</summary>
+    Friend Function UtilityFillScript(ByVal pobjSelector As Global.ContractSelector.ContractSelector, ByVal pintExchangeId As Integer) As Utilities.IScript
+        Return Utilities.UtilitiesHelper.UtilityScript.GetInstance.GetScript(pintExchangeId, pobjSelector.MarketId, pobjSelector.Symbol, pobjSelector.InstrumentName, pobjSelector.ExpiryDate, pobjSelector.ActualStrikePrice, pobjSelector.OptionType)
+    End Function
 
-    Friend UtilityValidateScript As Object() = New Object(99) {}
+    ''' <summary>Whether the scrip tables hold the contract chosen in the selector.</summary>
+    Friend Function UtilityValidateScript(ByVal pobjSelector As Global.ContractSelector.ContractSelector, ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer) As Boolean
+        Return Utilities.UtilitiesHelper.UtilityScript.GetInstance.GetScript(pintExchangeId, pintMarketId, pobjSelector.Symbol, pobjSelector.InstrumentName, pobjSelector.ExpiryDate, pobjSelector.ActualStrikePrice, pobjSelector.OptionType) IsNot Nothing
+    End Function
 
 End Class

@@ -11,9 +11,12 @@ Partial Class frmStarMFBuySell
         Return Nothing
     End Function
 
-    Friend NotInheritable Class LoginControl
-        Public Const UserId As String = "UserId"
-    End Class
+    ''' <summary>The signed-in user.</summary>
+    Friend ReadOnly Property LoginControl As Utilities.UtilitiesHelper.UtilityLoginDetails
+        Get
+            Return Utilities.UtilitiesHelper.UtilityLoginDetails.GETInstance
+        End Get
+    End Property
 
     Friend Const MSG_AMOUNTLESSTHEN As String = "MSG_AMOUNTLESSTHEN"
 

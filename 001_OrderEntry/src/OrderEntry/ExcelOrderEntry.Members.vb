@@ -85,7 +85,8 @@ Partial Class ExcelOrderEntry
 
     Friend OrderMessageBoardRef As Object
 
-    Friend oscriptCache As Object() = New Object(99) {}
+    ''' <summary>The scrips already looked up, by token, exchange and market.</summary>
+    Friend oscriptCache As New Dictionary(Of String, Object)
 
     Friend oZALROROOrder As Object
 

@@ -16,4 +16,7 @@ Partial Class NewTemporaryMW
         Public Const UserId As String = "UserId"
     End Class
 
+    ''' <summary>The user's own database, which the window opens to keep the temporary watch.</summary>
+    Private LocalDb As Finisar.SQLite.SQLiteConnection
+
 End Class

@@ -226,9 +226,9 @@ Partial Public Class frmNewMW
                     ' own application dispatcher is used. The call is marshalled onto that UI
                     ' thread.
                     If System.Windows.Application.Current Is Nothing Then
-                        MarketWatch.mainApplication.Dispatcher.Invoke(New Action(AddressOf ObjectIniaitlized))
+                        MarketWatch.mainApplication.Dispatcher.Invoke(New System.Action(AddressOf ObjectIniaitlized))
                     Else
-                        System.Windows.Application.Current.Dispatcher.Invoke(New Action(AddressOf ObjectIniaitlized))
+                        System.Windows.Application.Current.Dispatcher.Invoke(New System.Action(AddressOf ObjectIniaitlized))
                     End If
                 End If
             Else

@@ -666,6 +666,9 @@ Partial Class BuySellCashControl
         Public Shared IsConnectToBackOffice As Boolean
     End Class
 
+    ''' <summary>Whether the surveillance warning opens with No focused.</summary>
+    Friend OnsurveillanceRisk As Boolean
+
 End Class
 
 End Namespace

@@ -64,9 +64,9 @@ Partial Public Class frmMultiLegMW
                     ' market watch's own dispatcher is used instead. Invoke runs the collection
                     ' update synchronously on that dispatcher's thread.
                     If System.Windows.Application.Current Is Nothing Then
-                        CommonFrontEnd.View.Touchline.MarketWatch.mainApplication.Dispatcher.Invoke(New Action(Sub() MainWindow_AddScriptToCustomCollectionForMultilegMW()))
+                        CommonFrontEnd.View.Touchline.MarketWatch.mainApplication.Dispatcher.Invoke(New System.Action(Sub() MainWindow_AddScriptToCustomCollectionForMultilegMW()))
                     Else
-                        System.Windows.Application.Current.Dispatcher.Invoke(New Action(Sub() MainWindow_AddScriptToCustomCollectionForMultilegMW()))
+                        System.Windows.Application.Current.Dispatcher.Invoke(New System.Action(Sub() MainWindow_AddScriptToCustomCollectionForMultilegMW()))
                     End If
                 End If
             Else

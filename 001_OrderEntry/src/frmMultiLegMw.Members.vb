@@ -74,7 +74,13 @@ Partial Class frmMultiLegMW
 
     Friend BroadcastListener As Object
 
-    Friend BroadcastMessage As Object() = New Object(99) {}
+    ''' <summary>
+    ''' Sends a request to a servlet of the application server and returns its reply: the main
+    ''' window's GetDataFromServer, under the name this window calls it by.
+    ''' </summary>
+    Friend Function BroadcastMessage(ByVal pstrServlet As String, ByVal pstrParameters() As String, ByVal pstrValues() As String, Optional ByVal pblnSecure As Boolean = False, Optional ByVal pobjDelegate As [Delegate] = Nothing, Optional ByVal pblnIsOrderBook As Boolean = False, Optional ByVal pstrOrderNumber As String = "") As String
+        Return modMDI.GetDataFromServer(pstrServlet, pstrParameters, pstrValues, pblnSecure, pobjDelegate, pblnIsOrderBook, pstrOrderNumber)
+    End Function
 
     Friend Const BUY_CALL As String = "BUY_CALL"
 
@@ -482,7 +488,8 @@ Partial Class frmMultiLegMW
 
     Friend Const LOC_SCRIP_EXISTS As String = "LOC_SCRIP_EXISTS"
 
-    Friend Const LocalDbCollection As String = "LocalDbCollection"
+    ''' <summary>The user's own database, where the watch's tokens are kept.</summary>
+    Friend LocalDbCollection As Finisar.SQLite.SQLiteConnection
 
     Friend NotInheritable Class Login
         Public Const UserId As String = "UserId"
@@ -513,7 +520,8 @@ Partial Class frmMultiLegMW
 
     Friend mdichildActive As Object
 
-    Friend mdictSymbolSearch As Object() = New Object(99) {}
+    ''' <summary>The scrips found by symbol, by key.</summary>
+    Friend mdictSymbolSearch As New Dictionary(Of String, Object)
 
     Friend mdishares As New Hashtable
 
@@ -529,7 +537,8 @@ Partial Class frmMultiLegMW
         Public Shared strSLBMWMessage As Object
     End Class
 
-    Friend mFOMultiMktWatches As Object() = New Object(99) {}
+    ''' <summary>The open futures and options multi-leg watches.</summary>
+    Friend mFOMultiMktWatches As New ArrayList
 
     Friend mfrmActiveMultiLegMW As Object
 
@@ -882,7 +891,8 @@ Partial Class frmMultiLegMW
 
     Friend userMessages As Object
 
-    Friend Const UserSettingsTable As String = "UserSettingsTable"
+    ''' <summary>The user's settings database.</summary>
+    Friend UserSettingsTable As Finisar.SQLite.SQLiteConnection
 
     Friend Const UseSQLforUserSettings As String = "UseSQLforUserSettings"
 
@@ -895,5 +905,7 @@ Partial Class frmMultiLegMW
     Friend mstrInstrumentType As String = String.Empty
     Friend mstrSeries As String = String.Empty
     Friend mstrOptionType As String = String.Empty
+
+    Friend Const SPACE As String = " "
 
 End Class

@@ -870,6 +870,9 @@ Partial Class BuySellFuturesControl
 
     Friend WithEvents BackOffice As LoginBackOfficeIdControl.BackOffice
 
+    ''' <summary>The exchange list that the commodity and currency checks read.</summary>
+    Friend WithEvents 큕 As New GUI.cmpCombobox
+
 End Class
 
 End Namespace

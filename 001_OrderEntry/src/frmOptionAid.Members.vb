@@ -40,10 +40,10 @@ Partial Class frmOptionAid
 
     Friend CurrentOptionAid As Object
 
-    Friend Sub DebugThreadfunction(ByVal sender As Object, ByVal e As EventArgs)
+    Friend Sub DebugThreadfunction()
     End Sub
 
-    Friend Sub DebugThreadfunctionforput(ByVal sender As Object, ByVal e As EventArgs)
+    Friend Sub DebugThreadfunctionforput()
     End Sub
 
     Friend Const DividentYield As String = "DividentYield"
@@ -168,8 +168,14 @@ Partial Class frmOptionAid
 
     Friend objSymbolInfo As Object
 
+    ''' <summary>
+    ''' The option search whose column names key the form's saved values. The names are not in the
+    ''' tree: each is a placeholder made from its own name.
+    ''' </summary>
     Friend NotInheritable Class OptionSearch
-        Public Const GetInstance As String = "GetInstance"
+        Public Shared ReadOnly Property GetInstance As New OptionSearch
+        Public ReadOnly Property MarketIdColumnName As String = "MarketIdColumnName"
+        Public ReadOnly Property SegmentColumnName As String = "SegmentColumnName"
     End Class
 
     Friend Const ParentCommonBaseForm As String = "ParentCommonBaseForm"

@@ -39,11 +39,13 @@ Partial Class frmMaintainArbritrageMarketWatch
 
     Friend isLocalDB As Boolean
 
-    Friend WithEvents lblCall As New GUI.cmpLabel
+    ''' <summary>The name stem of the legs' caption labels.</summary>
+    Friend Const lblCall As String = "lblCall"
 
     Friend Const LegBase As String = "LegBase"
 
-    Friend WithEvents lvwFormulaColumnsBase As New ListView
+    ''' <summary>The name stem of the legs' formula column lists.</summary>
+    Friend Const lvwFormulaColumnsBase As String = "lvwFormulaColumnsBase"
 
     Friend Const MarketWatchNameCannotBeBlank As String = ""
 
@@ -76,7 +78,8 @@ Partial Class frmMaintainArbritrageMarketWatch
 
     Friend toMarket As Object
 
-    Friend WithEvents txtNoOfLegsBase As New GUI.cmpTextbox
+    ''' <summary>The name of the leg count box.</summary>
+    Friend Const txtNoOfLegsBase As String = "txtNoOfLegsBase"
 
     Friend UserMarketWatchCollection As New ArrayList
 

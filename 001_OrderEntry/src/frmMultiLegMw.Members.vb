@@ -86,7 +86,13 @@ Partial Class frmMultiLegMW
 
     Friend Const BUY_PUT As String = "BUY_PUT"
 
-    Friend CallC As Object() = New Object(99) {}
+    ''' <summary>
+    ''' Sends a request to a servlet of the application server and returns its reply: the main
+    ''' window's GetDataFromServer, under the name this window calls it by.
+    ''' </summary>
+    Friend Function CallC(ByVal pstrServlet As String, ByVal pstrParameters() As String, ByVal pstrValues() As String, Optional ByVal pblnSecure As Boolean = False, Optional ByVal pobjDelegate As [Delegate] = Nothing, Optional ByVal pblnIsOrderBook As Boolean = False, Optional ByVal pstrOrderNumber As String = "") As String
+        Return modMDI.GetDataFromServer(pstrServlet, pstrParameters, pstrValues, pblnSecure, pobjDelegate, pblnIsOrderBook, pstrOrderNumber)
+    End Function
 
     Friend Sub CallMultiLegScreenMW(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing, Optional ByVal p4 As Object = Nothing, Optional ByVal p5 As Object = Nothing, Optional ByVal p6 As Object = Nothing, Optional ByVal p7 As Object = Nothing, Optional ByVal p8 As Object = Nothing)
     End Sub
@@ -743,7 +749,15 @@ Partial Class frmMultiLegMW
 
     Friend Const Option_SLB As String = "Option_SLB"
 
-    Friend WithEvents pnlControl As New GUI.cmpPanel
+    ''' <summary>
+    ''' The host of the window's market watch grid: the designer's element host, which fills the
+    ''' window and carries its quick menu.
+    ''' </summary>
+    Friend ReadOnly Property pnlControl As System.Windows.Forms.Integration.ElementHost
+        Get
+            Return elementHostComplexOrders
+        End Get
+    End Property
 
     Friend Const RECORD_SEPARATOR_MT002 As String = "RECORD_SEPARATOR_MT002"
 

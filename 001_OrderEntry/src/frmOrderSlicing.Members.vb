@@ -65,7 +65,8 @@ Partial Class frmOrderSlicing
 
     Friend Event ControlLoaded(ByVal sender As Object, ByVal e As EventArgs)
 
-    Friend dicDataPoints As Object() = New Object(99) {}
+    ''' <summary>The data points of the scrips, by token, exchange and market.</summary>
+    Friend dicDataPoints As New Dictionary(Of String, Object)
 
     Friend WithEvents dtgData As New GUI.cmpTextbox
 
@@ -236,7 +237,10 @@ Partial Class frmOrderSlicing
 
     Friend WithEvents pnlStartTime As New GUI.cmpPanel
 
-    Friend RefreshQuoteInformation As Object() = New Object(99) {}
+    ''' <summary>The last traded price of the chosen scrip (m_lngScriptCode) from the broadcast quotes.</summary>
+    Friend Function RefreshQuoteInformation(ByVal plngExchangeId As Long, ByVal plngMarketId As Long) As Decimal
+        Return CDec(MarketQuotes.Instance.GetLTPFromHash(m_lngScriptCode, CInt(plngExchangeId), CInt(plngMarketId)))
+    End Function
 
     Friend RSplitterC13 As Object() = New Object(99) {}
 

@@ -364,6 +364,8 @@ Partial Class frmMultiLegMW
         Public Shared SQLITEConnection As Object
         Public Shared mobjResMgr As Object
         Public Shared pblnIsFOEnabled As Object
+        ''' <summary>Whether the user may trade on the MCX-SX exchange, as pblnIsFOEnabled for F&amp;O.</summary>
+        Public Shared pblnIsMCXSXEnabled As Boolean
     End Class
 
     Friend Const GLOBAL_MAX_SCRIPS As String = "GLOBAL_MAX_SCRIPS"
@@ -764,7 +766,17 @@ Partial Class frmMultiLegMW
     Friend Sub RefreshData_Elapsed(ByVal sender As Object, ByVal e As EventArgs)
     End Sub
 
-    Friend RefreshMarketWatch As Object() = New Object(99) {}
+    ''' <summary>
+    ''' Loads the watch again: -1 (or the watch's own id) reloads the watch shown (RefreshMe),
+    ''' another id loads that watch.
+    ''' </summary>
+    Friend Sub RefreshMarketWatch(ByVal pintMarketWatchId As Integer)
+        If pintMarketWatchId = -1 OrElse pintMarketWatchId = CInt(MarketWatchId) Then
+            RefreshMe()
+        Else
+            LoadMultiLegMW(pintMarketWatchId)
+        End If
+    End Sub
 
     Friend Const REQUEST_NAME_MT002 As String = "REQUEST_NAME_MT002"
 

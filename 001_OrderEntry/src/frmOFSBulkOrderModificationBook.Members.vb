@@ -119,6 +119,26 @@ Partial Class frmOFSBulkOrderModificationBook
         End Get
     End Property
 
+    ''' <summary>Refills the book when the main window has stored a partial download of the orders.</summary>
+    Private Sub FillAfterPartialDownload(ByVal sender As Object, ByVal e As EventArgs)
+        ListOrder()
+    End Sub
+
+    Private Delegate Sub DelOrderCount()
+    Private Delegate Sub DelControlsEnable(ByVal booVal As Boolean)
+
+    Private Enum BookType
+        Order
+        Trade
+    End Enum
+
+    Private UserControlTempMDI As Object
+
+    ''' <summary>Docks the filter panel of a book in the main window's dock manager (the panel stays in the form).</summary>
+    Private Sub SetDockUndockCDD(ByVal pobjForm As Form, ByVal pobjPanel As Control, ByVal pstrTitle As String, ByVal penmBookType As BookType, ByVal pobjTempMDI As Object, ByVal pobjDockManager As Object)
+        pobjPanel.Visible = True
+    End Sub
+
     Private Function AccountSelectorContainer() As Control
         Return SearchControlProduct
     End Function
@@ -173,8 +193,8 @@ Partial Class frmOFSBulkOrderModificationBook
         End Property
         Public Shared objZALRORO_splitter As Object
         Public Shared objZALRORO_IDX_Config As Object
-        Public Shared Function GetSessionInfo() As UtilityLoginDetails
-            Return modMDI.gobjUtilityLoginDetails
+        Public Shared Function GetSessionInfo() As String
+            Return modMDI.gobjUtilityLoginDetails.LoginKeyValue
         End Function
     End Class
 
@@ -261,6 +281,10 @@ Partial Class frmOFSBulkOrderModificationBook
     Private Const BuySell As String = "BuySell"
     Private Const CANCEL_ALL_ORDERS As String = "CANCEL_ALL_ORDERS"
 
+    Private NotInheritable Class DateFormat
+        Public Const FRADE_DATE_FORMAT_SHORT As String = "dd-MM-yyyy HH:mm:ss"
+    End Class
+
     Private Shared Function AppendEndVt() As String
         Return VT
     End Function
@@ -288,7 +312,7 @@ Partial Class frmOFSBulkOrderModificationBook
     ''' <summary>The user's transaction database, which the screen's record reader reads the orders from.</summary>
     Private Sub GetDatabaseConnection(ByRef pobjConnection As SqlClient.SqlConnection, ByVal pintScreenId As Integer)
         If mobjTransactionConnection Is Nothing OrElse mobjTransactionConnection.State <> ConnectionState.Open Then
-            Utilities.LocalDbUtilitySQL.OpenUserSpecificDatabase(mobjTransactionConnection, LoginDetails.UserId, Constants.General.DATABASE_TRANSACTION, Application.StartupPath, NULL_STRING)
+            Utilities.LocalDbUtilitySQL.OpenUserSpecificDatabase(mobjTransactionConnection, LoginDetails.UserId, Constants.General.DATABASE_TRANSACTION, Application.StartupPath, String.Empty)
         End If
         pobjConnection = mobjTransactionConnection
     End Sub
@@ -535,12 +559,8 @@ Partial Class frmOFSBulkOrderModificationBook
     Friend Function CloseApplication(Optional ByVal p1 As Object = Nothing) As Object
         Return Nothing
     End Function
-    Friend NotInheritable Class GetFilterDropdownControl
-        Public Const Tag As String = "Tag"
-    End Class
-    Friend NotInheritable Class GetFilterContainer
-        Public Const Tag As String = "Tag"
-    End Class
+    Friend WithEvents GetFilterDropdownControl As New GUI.cmpCombobox
+    Friend WithEvents GetFilterContainer As New GUI.cmpPanel
     Friend WithEvents tsbltCheckBoxRefresh As New System.Windows.Forms.ToolStripLabel
     Friend WithEvents tsbNoBackGroundOrder As New System.Windows.Forms.ToolStripLabel
     Friend WithEvents tsbLoadOrderWindow As New System.Windows.Forms.ToolStripLabel

@@ -1,3 +1,4 @@
+Imports Infrastructure
 Imports System.Windows.Forms
 Imports FasTradeListview
 Imports Utilities.UtilitiesHelper
@@ -444,6 +445,43 @@ Partial Class frmOrderExecutionSummary
     Private Function FetchNSaveToZALRORO(ByVal pstrUserId As String, ByVal pstrBackOfficeId As String) As Boolean
         Return False
     End Function
+    ''' <summary>After the columns are set, the column indexes of the rows are read again.</summary>
+    Private Sub AddColumns(ByVal pstrColumn1 As String, ByVal pstrColumn2 As String, ByVal pstrColumn3 As String, ByVal pstrColumn4 As String, ByVal pstrColumn5 As String)
+        GetIDListColumn()
+        MyColumnresize()
+    End Sub
+
+    ''' <summary>Fills the book again from the stored trades.</summary>
+    Private Sub PopulateData()
+        LoadWithRepositoryTrades(String.Empty, String.Empty, String.Empty, String.Empty, String.Empty)
+    End Sub
+
+    ' The routines below are called by the book's files and held by no file; their work could not
+    ' be recovered from the callers, so they keep the book's state as the callers leave it.
+    Private Sub LoadWithRepositoryTrades(ByVal pstrTradeNumber As String, ByVal pstrUserId As String, ByVal pstrExchange As String, ByVal pstrToken As String, ByVal pstrOrderNumber As String)
+        Logger.WriteLog("LoadWithRepositoryTrades : " & pstrOrderNumber)
+    End Sub
+
+    Private Sub FindTradesFromWebServer(ByVal pblnGetValuesFromControl As Boolean, ByVal pblnSetPrefix As Boolean, ByVal pstrOrdNum As String, ByVal pstrUsId As String, ByVal pstrExch As String, ByVal pstrToken As String, ByVal pstrTrdNum As String, ByVal pstrOrdTrnsCd As String, ByVal pobjRecordHelper As RecordSplitter.RecordHelper)
+        Logger.WriteLog("FindTradesFromWebServer : " & pstrOrdNum)
+    End Sub
+
+    ''' <summary>A floating book goes back into its window (the program's books are not floated).</summary>
+    Private Sub ClosePopupWindow(ByVal pobjDockManager As Object, ByVal pblnChildForm As Boolean)
+        If pblnChildForm Then Me.Activate()
+    End Sub
+
+    ''' <summary>Shows the search panel above the list with its heading.</summary>
+    Private Sub SetTabCtl(ByVal pobjForm As Form, ByVal pobjPanel As Control, ByVal pstrHeading As String, ByVal pintIndex As Integer, ByVal pobjDetailPanel As Control, ByVal pobjDockManager As Object)
+        pobjPanel.Text = pstrHeading
+        pobjPanel.Visible = True
+        pobjDetailPanel.Visible = True
+    End Sub
+
+    ''' <summary>Brings the trade and order summary forward after the book is closed.</summary>
+    Private Sub TradeSummary(ByVal pblnShow As Boolean)
+        If pblnShow AndAlso FormsCollection.Count > 0 Then FormsCollection(FormsCollection.Count - 1).Activate()
+    End Sub
 #End Region
 
 End Class

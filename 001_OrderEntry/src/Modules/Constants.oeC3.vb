@@ -26,6 +26,7 @@ Namespace Constants
     ''' <summary>The market codes of the snap quote.</summary>
     Public NotInheritable Class MarketSnapQuoteCode
         Public Const LME As String = "LME"
+        Public Const LME_RING As String = "LME_RING"
     End Class
 
 End Namespace

@@ -539,10 +539,10 @@ Partial Public Class frmOFSBulkOrderModificationBook
             If (Not objOrderItem Is Nothing) Then
                 ' Only the first checked or selected row is acted on. Its row in the virtual list
                 ' is found by matching its text in the OE_ID column, and the first match is used.
-                Dim intArrIndexArr() As Integer = CType(objOrderList, FasTradeListview.VirtualObjectListView).FindTextMatchsInRange(objOrderItem.Text, 0, intExchangeSymbol, False)
-                strExchangeSymbol = CType(objOrderList, FasTradeListview.VirtualObjectListView).GetItemAt(intArrIndexArr(0), intExchangeSymbol).Trim()
-                strAction = CType(objOrderList, FasTradeListview.VirtualObjectListView).GetItemAt(intArrIndexArr(0), intActionColIndex).Trim()
-                strCurrentStatus = CType(objOrderList, FasTradeListview.VirtualObjectListView).GetItemAt(intArrIndexArr(0), intColIndeinitialStatus).Trim()
+                Dim intArrIndexArr() As Integer = objOrderList.FindTextMatchsInRange(objOrderItem.Text, 0, intExchangeSymbol, False)
+                strExchangeSymbol = objOrderList.GetItemAt(intArrIndexArr(0), intExchangeSymbol).Trim()
+                strAction = objOrderList.GetItemAt(intArrIndexArr(0), intActionColIndex).Trim()
+                strCurrentStatus = objOrderList.GetItemAt(intArrIndexArr(0), intColIndeinitialStatus).Trim()
                 arrStrModifyOrdIndividual(0) = Constants.Orders.OE_ID
                 arrStrModifyOrdIndividual(1) = Constants.General.MESSAGE_CHANGE
                 arrStrModifyOrdIndividualFlag(0) = strExchangeSymbol
@@ -554,8 +554,8 @@ Partial Public Class frmOFSBulkOrderModificationBook
 
                     'Response Starts with OK after successfull updation on server
                     If strResponseStr.StartsWith(Constants.General.OK) Then
-                        CType(objOrderList, FasTradeListview.VirtualObjectListView).SetModifiedValueToRecord(Constants.Orders.MODIFIED_VAL_STS_APPROVED_BY_TRADER, intArrIndexArr(0), intColIndeinitialStatus, False, True)
-                        CType(objOrderList, FasTradeListview.VirtualObjectListView).RefreshRow(intArrIndexArr(0))
+                        objOrderList.SetModifiedValueToRecord(Constants.Orders.MODIFIED_VAL_STS_APPROVED_BY_TRADER, intArrIndexArr(0), intColIndeinitialStatus, False, True)
+                        objOrderList.RefreshRow(intArrIndexArr(0))
                     Else
                         ShowMessage(Me, strResponseStr, ApplicationName, ScreenMessage.VALIDATION_IND_ORD_TITLE, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                     End If
@@ -592,10 +592,10 @@ Partial Public Class frmOFSBulkOrderModificationBook
                 End If
             End If
             If (Not objOrderItem Is Nothing) Then
-                Dim intArrIndexArr() As Integer = CType(objOrderList, FasTradeListview.VirtualObjectListView).FindTextMatchsInRange(objOrderItem.Text, 0, intExchangeSymbol, False)
-                strExchangeSymbol = CType(objOrderList, FasTradeListview.VirtualObjectListView).GetItemAt(intArrIndexArr(0), intExchangeSymbol).Trim()
-                strAction = CType(objOrderList, FasTradeListview.VirtualObjectListView).GetItemAt(intArrIndexArr(0), intActionColIndex).Trim()
-                strCurrentStatus = CType(objOrderList, FasTradeListview.VirtualObjectListView).GetItemAt(intArrIndexArr(0), intColIndeinitialStatus).Trim()
+                Dim intArrIndexArr() As Integer = objOrderList.FindTextMatchsInRange(objOrderItem.Text, 0, intExchangeSymbol, False)
+                strExchangeSymbol = objOrderList.GetItemAt(intArrIndexArr(0), intExchangeSymbol).Trim()
+                strAction = objOrderList.GetItemAt(intArrIndexArr(0), intActionColIndex).Trim()
+                strCurrentStatus = objOrderList.GetItemAt(intArrIndexArr(0), intColIndeinitialStatus).Trim()
                 arrStrModifyOrdIndividual(0) = Constants.Orders.OE_ID
                 arrStrModifyOrdIndividual(1) = Constants.General.MESSAGE_CHANGE
                 arrStrModifyOrdIndividualFlag(0) = strExchangeSymbol
@@ -606,8 +606,8 @@ Partial Public Class frmOFSBulkOrderModificationBook
                     Dim strResponseStr As String = general.SendRequestToServer(Constants.Order.APPROVE_REJECT_NEGO_SERVLET_NAME, arrStrModifyOrdIndividual, arrStrModifyOrdIndividualFlag, False, Nothing, False, Constants.General.EMPTY_STRING)
                     'Response Starts with OK after successfull updation on server
                     If strResponseStr.StartsWith(Constants.General.OK) Then
-                        CType(objOrderList, FasTradeListview.VirtualObjectListView).SetModifiedValueToRecord(Constants.Orders.MODIFIED_VAL_STS_APPROVED_BY_TRADER, intArrIndexArr(0), intColIndeinitialStatus, False, True)
-                        CType(objOrderList, FasTradeListview.VirtualObjectListView).RefreshRow(intArrIndexArr(0))
+                        objOrderList.SetModifiedValueToRecord(Constants.Orders.MODIFIED_VAL_STS_APPROVED_BY_TRADER, intArrIndexArr(0), intColIndeinitialStatus, False, True)
+                        objOrderList.RefreshRow(intArrIndexArr(0))
                     Else
                         ShowMessage(Me, strResponseStr, ApplicationName, ScreenMessage.VALIDATION_IND_ORD_TITLE, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                     End If
@@ -644,10 +644,10 @@ Partial Public Class frmOFSBulkOrderModificationBook
                 End If
             End If
             If (Not objOrderItem Is Nothing) Then
-                Dim intArrIndexArr() As Integer = CType(objOrderList, FasTradeListview.VirtualObjectListView).FindTextMatchsInRange(objOrderItem.Text, 0, intExchangeSymbol, False)
-                strExchangeSymbol = CType(objOrderList, FasTradeListview.VirtualObjectListView).GetItemAt(intArrIndexArr(0), intExchangeSymbol).Trim()
-                strAction = CType(objOrderList, FasTradeListview.VirtualObjectListView).GetItemAt(intArrIndexArr(0), intActionColIndex).Trim()
-                strCurrentStatus = CType(objOrderList, FasTradeListview.VirtualObjectListView).GetItemAt(intArrIndexArr(0), intColIndeinitialStatus).Trim()
+                Dim intArrIndexArr() As Integer = objOrderList.FindTextMatchsInRange(objOrderItem.Text, 0, intExchangeSymbol, False)
+                strExchangeSymbol = objOrderList.GetItemAt(intArrIndexArr(0), intExchangeSymbol).Trim()
+                strAction = objOrderList.GetItemAt(intArrIndexArr(0), intActionColIndex).Trim()
+                strCurrentStatus = objOrderList.GetItemAt(intArrIndexArr(0), intColIndeinitialStatus).Trim()
                 arrStrModifyOrdIndividual(0) = Constants.Orders.OE_ID
                 arrStrModifyOrdIndividual(1) = Constants.General.MESSAGE_CHANGE
                 arrStrModifyOrdIndividualFlag(0) = strExchangeSymbol
@@ -658,8 +658,8 @@ Partial Public Class frmOFSBulkOrderModificationBook
                     Dim strResponseStr As String = general.SendRequestToServer(Constants.Order.APPROVE_REJECT_NEGO_SERVLET_NAME, arrStrModifyOrdIndividual, arrStrModifyOrdIndividualFlag, False, Nothing, False, Constants.General.EMPTY_STRING)
                     'Response Starts with OK after successfull updation on server
                     If strResponseStr.StartsWith(Constants.General.OK) Then
-                        CType(objOrderList, FasTradeListview.VirtualObjectListView).SetModifiedValueToRecord(Constants.Orders.MODIFIED_VAL_STS_APPROVED_BY_TRADER, intArrIndexArr(0), intColIndeinitialStatus, False, True)
-                        CType(objOrderList, FasTradeListview.VirtualObjectListView).RefreshRow(intArrIndexArr(0))
+                        objOrderList.SetModifiedValueToRecord(Constants.Orders.MODIFIED_VAL_STS_APPROVED_BY_TRADER, intArrIndexArr(0), intColIndeinitialStatus, False, True)
+                        objOrderList.RefreshRow(intArrIndexArr(0))
                     Else
                         ShowMessage(Me, strResponseStr, ApplicationName, ScreenMessage.VALIDATION_IND_ORD_TITLE, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                     End If

@@ -320,6 +320,19 @@ Partial Class frmOFSBulkOrderModificationBook
     Private Sub GetTradeDatabaseConnection(ByRef pobjConnection As SqlClient.SqlConnection, ByVal pintScreenId As Integer)
         GetDatabaseConnection(pobjConnection, pintScreenId)
     End Sub
+    ''' <summary>The form's own sender: posts the fields to the servlet and returns the reply.</summary>
+    Private Function SendRequestToServer(ByVal pstrServlet As String, ByVal pstrFields() As String, ByVal pstrValues() As String, ByVal pblnBulk As Boolean, ByVal pstrAction As String, ByVal pstrOrderNumber As String) As String
+        Return HTTPRequestHelper.POSTRequest(pstrServlet, pstrFields, pstrValues)
+    End Function
+
+    ''' <summary>The program's request sender, as the order servlets are called through it.</summary>
+    Private NotInheritable Class RequestSender
+        Public Function SendRequestToServer(ByVal pstrServlet As String, ByVal pstrFields() As String, ByVal pstrValues() As String, ByVal pblnSecure As Boolean, ByVal pobjDelegate As [Delegate], ByVal pblnIsOrderBook As Boolean, ByVal pstrOrderNumber As String) As String
+            Return HTTPRequestHelper.HttpPostRequest(pstrServlet, pstrFields, pstrValues, pblnSecure, pobjDelegate, pblnIsOrderBook, pstrOrderNumber)
+        End Function
+    End Class
+
+    Private ReadOnly general As New RequestSender
 #End Region
 
 #Region "Called by the files and written nowhere: typed from their calls"

@@ -333,6 +333,138 @@ Partial Class frmOFSBulkOrderModificationBook
     End Class
 
     Private ReadOnly general As New RequestSender
+    ' ---- Routines whose work the callers and names show ----
+
+    ''' <summary>Posts the fields to a servlet and returns the reply (the program's one request path).</summary>
+    Private Function PostRequest(ByVal pstrServlet As String, ByVal pstrFields() As String, ByVal pstrValues() As String, ByVal pblnSecure As Boolean, ByVal pobjDelegate As [Delegate], ByVal pblnIsOrderBook As Boolean, ByVal pstrOrderNumber As String) As String
+        Return HTTPRequestHelper.HttpPostRequest(pstrServlet, pstrFields, pstrValues, pblnSecure, pobjDelegate, pblnIsOrderBook, pstrOrderNumber)
+    End Function
+
+    Private Function MProcessQueue(ByVal pstrServlet As String, ByVal pstrFields() As String, ByVal pstrValues() As String, ByVal pblnSecure As Boolean, ByVal pobjDelegate As [Delegate], ByVal pblnIsOrderBook As Boolean, ByVal pstrOrderNumber As String) As String
+        Return PostRequest(pstrServlet, pstrFields, pstrValues, pblnSecure, pobjDelegate, pblnIsOrderBook, pstrOrderNumber)
+    End Function
+
+    Private Function httpServerCallNoBackOfficeId(ByVal pstrServlet As String, ByVal pstrFields() As String, ByVal pstrValues() As String, ByVal pblnSecure As Boolean, ByVal pobjDelegate As [Delegate], ByVal pblnIsOrderBook As Boolean, ByVal pstrOrderNumber As String) As String
+        Return PostRequest(pstrServlet, pstrFields, pstrValues, pblnSecure, pobjDelegate, pblnIsOrderBook, pstrOrderNumber)
+    End Function
+
+    Private Function SendRequestToBackOffice(ByVal pstrServlet As String, ByVal pstrFields() As String, ByVal pstrValues() As String, ByVal pblnSecure As Boolean, ByVal pobjDelegate As [Delegate], ByVal pblnIsOrderBook As Boolean, ByVal pstrOrderNumber As String) As String
+        Return PostRequest(pstrServlet, pstrFields, pstrValues, pblnSecure, pobjDelegate, pblnIsOrderBook, pstrOrderNumber)
+    End Function
+
+    Private Function MakeHttpAPIRequest(ByVal pstrServlet As String, ByVal pstrFields() As String, ByVal pstrValues() As String, ByVal pblnSecure As Boolean, ByVal pobjDelegate As [Delegate], ByVal pblnIsOrderBook As Boolean, ByVal pstrOrderNumber As String) As String
+        Return PostRequest(pstrServlet, pstrFields, pstrValues, pblnSecure, pobjDelegate, pblnIsOrderBook, pstrOrderNumber)
+    End Function
+
+    Private Function CancelAllOrder(ByVal pstrServlet As String, ByVal pstrFields() As String, ByVal pstrValues() As String, ByVal pblnSecure As Boolean, ByVal pstrAction As String, ByVal pstrOrderNumber As String) As String
+        Return PostRequest(pstrServlet, pstrFields, pstrValues, pblnSecure, Nothing, False, pstrOrderNumber)
+    End Function
+
+    ''' <summary>Asks the server for a list and shows the reply in the trade or the order list.</summary>
+    Private Sub GetListFromASP(ByVal pstrServlet As String, ByVal pstrFields() As String, ByVal pstrValues() As String, ByVal pblnIsTrade As Boolean, ByVal pstrAction As String, ByVal pstrOrderNumber As String)
+        Dim lstrReply As String = PostRequest(pstrServlet, pstrFields, pstrValues, False, Nothing, Not pblnIsTrade, pstrOrderNumber)
+        If String.IsNullOrEmpty(lstrReply) Then Exit Sub
+        If pblnIsTrade Then
+            GetTradeVirtualListView.SetMessage(lstrReply)
+        Else
+            GetOrderVirtualListView.SetMessage(lstrReply)
+            SetIndices()
+        End If
+        RefreshOrderBookTotals()
+    End Sub
+
+    ''' <summary>Shows the orders read from the local store or the server in the order list.</summary>
+    Private Sub FillFromLDBorASPNavigate(ByVal pstrData As String, ByVal pstrOrderNumber As String, ByVal pstrTransactionCode As String, ByVal pobjRecordHelper As RecordSplitter.RecordHelper)
+        If pobjRecordHelper IsNot Nothing Then
+            GetOrderVirtualListView.SetMessage(pobjRecordHelper)
+        ElseIf Not String.IsNullOrEmpty(pstrData) Then
+            GetOrderVirtualListView.SetMessage(pstrData)
+        End If
+        RefreshOrderBookTotals()
+    End Sub
+
+    Private Sub RefreshForm(ByVal pstrRecord As String, ByVal pstrOrderNumber As String)
+        FillFromLDBorASPNavigate(pstrRecord, pstrOrderNumber, String.Empty, Nothing)
+    End Sub
+
+    Private Sub FillAfterLoad(ByVal pstrRecord As String)
+        FillFromLDBorASPNavigate(pstrRecord, String.Empty, String.Empty, Nothing)
+    End Sub
+
+    Private Sub RefreshTradeList(ByVal pstrData As String)
+        If Not String.IsNullOrEmpty(pstrData) Then GetTradeVirtualListView.SetMessage(pstrData)
+    End Sub
+
+    Private Sub ClearOrderList()
+        GetOrderVirtualListView.ClearObjects()
+    End Sub
+
+    Private Sub ResetOrderBook()
+        ClearOrderList()
+        RefreshOrderBookTotals()
+    End Sub
+
+    ''' <summary>The order count of the book in its labels and status bar.</summary>
+    Private Sub RefreshOrderBookTotals()
+        lblOrderCount.Text = CStr(GetOrderVirtualListView.GetItemCount())
+        sbarTotal.Text = lblOrderCount.Text
+    End Sub
+
+    Private Sub UpdateRecordSummary(ByVal pobjRecordHelper As RecordSplitter.RecordHelper)
+        RefreshOrderBookTotals()
+    End Sub
+
+    ''' <summary>The order numbers of the selected rows (or of every row), separated by pipes.</summary>
+    Private Function getSelectedOrdersIds(ByVal pblnAll As Boolean) As String
+        Return String.Join(STR_PIPE, OrderNumbers(pblnAll))
+    End Function
+
+    ''' <summary>The order numbers of the selected rows (or of every row), separated by commas.</summary>
+    Private Function GetAllOrderIdAsCSV(ByVal pblnAll As Boolean) As String
+        Return String.Join(",", OrderNumbers(pblnAll))
+    End Function
+
+    Private Function OrderNumbers(ByVal pblnAll As Boolean) As List(Of String)
+        Dim lobjNumbers As New List(Of String)
+        Dim lobjList As InheritedList.InheritedVirtualListfast = GetOrderVirtualListView
+        If pblnAll Then
+            For lintRow As Integer = 0 To lobjList.GetItemCount() - 1
+                lobjNumbers.Add(lobjList.GetItemAt(lintRow, srtIndice_OrderNumber).Trim)
+            Next
+        Else
+            For Each lintRow As Integer In lobjList.SelectedIndices
+                lobjNumbers.Add(lobjList.GetItemAt(lintRow, srtIndice_OrderNumber).Trim)
+            Next
+        End If
+        Return lobjNumbers
+    End Function
+
+    Private Sub enableDisableOrderBook(ByVal pblnEnable As Boolean)
+        GetOrderVirtualListView.Enabled = pblnEnable
+    End Sub
+
+    Private Sub DisableControls(ByVal pblnEnable As Boolean)
+        buttonSave.Enabled = pblnEnable
+        buttonCancel.Enabled = pblnEnable
+        buttonCancelModification.Enabled = pblnEnable
+    End Sub
+
+    ''' <summary>Whether the book refills itself as order messages arrive.</summary>
+    Private Sub AutoOrderRefresh(ByVal pblnRefresh As Boolean)
+        mblnAllowordertorefresh = pblnRefresh
+        mblnAllowtradetorefresh = pblnRefresh
+    End Sub
+
+    ''' <summary>The program keeps no local copy of the screens' data, so the books read the server.</summary>
+    Private Function HasDatabaseSettings(ByVal pstrUserId As String, ByVal pstrBackOfficeId As String) As Boolean
+        Return False
+    End Function
+
+    Private Function IsScreenDataInZALRORO(ByVal pobjScreenInfo As Object) As Boolean
+        Return False
+    End Function
+
+    Private Shared ShowMessageBox As Boolean
 #End Region
 
 #Region "Called by the files and written nowhere: typed from their calls"
@@ -398,23 +530,8 @@ Partial Class frmOFSBulkOrderModificationBook
         Return Nothing
     End Function
     Friend Const SELECT_ALL_ORDERS_FOR_MODIFY As String = "SELECT_ALL_ORDERS_FOR_MODIFY"
-    Friend Function enableDisableOrderBook(Optional ByVal p1 As Object = Nothing) As Object
-        Return Nothing
-    End Function
     Friend WithEvents cmbOrderTypes As New GUI.cmpCombobox
-    Friend Function getSelectedOrdersIds(Optional ByVal p1 As Object = Nothing) As Object
-        Return Nothing
-    End Function
-    Friend Function MProcessQueue(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing, Optional ByVal p4 As Object = Nothing, Optional ByVal p5 As Object = Nothing, Optional ByVal p6 As Object = Nothing, Optional ByVal p7 As Object = Nothing) As Object
-        Return Nothing
-    End Function
     Friend gstrUnSolicitedTrade As String = String.Empty
-    Friend Function DisableControls(Optional ByVal p1 As Object = Nothing) As Object
-        Return Nothing
-    End Function
-    Friend Function GetListFromASP(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing, Optional ByVal p4 As Object = Nothing, Optional ByVal p5 As Object = Nothing, Optional ByVal p6 As Object = Nothing) As Object
-        Return Nothing
-    End Function
     Friend Const ACCOUNT_ID As String = "ACCOUNT_ID"
     Friend Const ORDER_TRADED_QTY_FIX As String = "ORDER_TRADED_QTY_FIX"
     Friend Function SetEditGridValueHolder(Optional ByVal p1 As Object = Nothing) As Object
@@ -435,12 +552,6 @@ Partial Class frmOFSBulkOrderModificationBook
         Public Const STR_BOOKTYPECOMBO As String = "STR_BOOKTYPECOMBO"
         Public Const URL_LIST_OMSORDER As String = "URL_LIST_OMSORDER"
     End Class
-    Friend Function HasDatabaseSettings(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing) As Object
-        Return Nothing
-    End Function
-    Friend Function AutoOrderRefresh(Optional ByVal p1 As Object = Nothing) As Object
-        Return Nothing
-    End Function
     Friend Function FillListPopups(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing, Optional ByVal p4 As Object = Nothing, Optional ByVal p5 As Object = Nothing) As Object
         Return Nothing
     End Function
@@ -449,9 +560,6 @@ Partial Class frmOFSBulkOrderModificationBook
     Friend Const PRICE As String = "PRICE"
     Friend Const MARKET_TYPE As String = "MARKET_TYPE"
     Friend Const ORDER_TOTAL_QTY_FIX As String = "ORDER_TOTAL_QTY_FIX"
-    Friend Function RefreshOrderBookTotals() As Object
-        Return Nothing
-    End Function
     Friend Const HT_ORDER_LOCALNO As String = "HT_ORDER_LOCALNO"
     Friend Const INSTRUMENT_ID_FIX_STRING As String = "INSTRUMENT_ID_FIX_STRING"
     Friend WithEvents txtTradedValue As New GUI.cmpTextbox
@@ -464,9 +572,6 @@ Partial Class frmOFSBulkOrderModificationBook
     Friend Const AVOID_COPY_TRADE_BULKMODIFY As String = "AVOID_COPY_TRADE_BULKMODIFY"
     Friend WithEvents cmdMktOrderBook As New GUI.cmpButton
     Friend IsBackOfficeId As Boolean
-    Friend Function httpServerCallNoBackOfficeId(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing, Optional ByVal p4 As Object = Nothing, Optional ByVal p5 As Object = Nothing, Optional ByVal p6 As Object = Nothing, Optional ByVal p7 As Object = Nothing) As Object
-        Return Nothing
-    End Function
     Friend Const CANCEL_QUERY_TYPE As String = "CANCEL_QUERY_TYPE"
     Friend Const DTC_ORDER_MODIFICATION As String = "DTC_ORDER_MODIFICATION"
     Friend NotInheritable Class KeyMapConst
@@ -478,33 +583,18 @@ Partial Class frmOFSBulkOrderModificationBook
     Friend Const ERROR_IN_CANCEL_ORDER As String = "ERROR_IN_CANCEL_ORDER"
     Friend Const ORDER_CANCELLED_AT As String = "ORDER_CANCELLED_AT"
     Friend WithEvents lblTradeTotal As New GUI.cmpLabel
-    Friend Function SendRequestToBackOffice(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing, Optional ByVal p4 As Object = Nothing, Optional ByVal p5 As Object = Nothing, Optional ByVal p6 As Object = Nothing, Optional ByVal p7 As Object = Nothing) As Object
-        Return Nothing
-    End Function
     Friend WithEvents ucSearchQuotes As New System.Windows.Forms.UserControl
     Friend WithEvents btnSearch As New GUI.cmpButton
     Friend WithEvents grpSearch As New System.Windows.Forms.GroupBox
     Friend WithEvents ucBOOkRadios As New System.Windows.Forms.UserControl
     Friend WithEvents tbSSONumber As New GUI.cmpTextbox
-    Friend Function GetAllOrderIdAsCSV(Optional ByVal p1 As Object = Nothing) As Object
-        Return Nothing
-    End Function
     Friend strBackOfficeLoginId As String = String.Empty
     Friend WithEvents txtOrderNumber As New GUI.cmpTextbox
     Friend WithEvents txtTotalQuantity As New GUI.cmpTextbox
-    Friend Function FillFromLDBorASPNavigate(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing, Optional ByVal p4 As Object = Nothing) As Object
-        Return Nothing
-    End Function
     Friend Const SYMBOL_DISPLAY As String = "SYMBOL_DISPLAY"
     Friend Const SERIES As String = "SERIES"
     Friend Const VOLUME As String = "VOLUME"
     Friend Const DISCLOSED_VOLUME As String = "DISCLOSED_VOLUME"
-    Friend Function UpdateRecordSummary(Optional ByVal p1 As Object = Nothing) As Object
-        Return Nothing
-    End Function
-    Friend Function ResetOrderBook() As Object
-        Return Nothing
-    End Function
     Friend Const ORDER_QUANTITY_FIX As String = "ORDER_QUANTITY_FIX"
     Friend Const ENTER_TRADED_QTY_FIX As String = "ENTER_TRADED_QTY_FIX"
     Friend WithEvents txtTradedQty As New GUI.cmpTextbox
@@ -551,12 +641,6 @@ Partial Class frmOFSBulkOrderModificationBook
         Return Nothing
     End Function
     Friend g_TradeLayoutDefault As Object
-    Friend Function MakeHttpAPIRequest(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing, Optional ByVal p4 As Object = Nothing, Optional ByVal p5 As Object = Nothing, Optional ByVal p6 As Object = Nothing, Optional ByVal p7 As Object = Nothing) As Object
-        Return Nothing
-    End Function
-    Friend Function CancelAllOrder(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing, Optional ByVal p4 As Object = Nothing, Optional ByVal p5 As Object = Nothing, Optional ByVal p6 As Object = Nothing) As Object
-        Return Nothing
-    End Function
     Friend NotInheritable Class LayoutTypes
         Public Const frmOfsOrderBook As String = "frmOfsOrderBook"
     End Class
@@ -598,16 +682,10 @@ Partial Class frmOFSBulkOrderModificationBook
         Return Nothing
     End Function
     Friend blnCheckZALROROBeforeASP As Boolean
-    Friend Function IsScreenDataInZALRORO(Optional ByVal p1 As Object = Nothing) As Object
-        Return Nothing
-    End Function
     Friend Function GetWhereClauseForZALRORO(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing, Optional ByVal p4 As Object = Nothing) As Object
         Return Nothing
     End Function
     Friend Function ModifyExistingRowInOrder(Optional ByVal p1 As Object = Nothing) As Object
-        Return Nothing
-    End Function
-    Friend Function ClearOrderList() As Object
         Return Nothing
     End Function
     Friend mEnOrderBookTypeMessage As Object
@@ -620,16 +698,10 @@ Partial Class frmOFSBulkOrderModificationBook
     Friend Function ModifyExistingRowsInTrade(Optional ByVal p1 As Object = Nothing) As Object
         Return Nothing
     End Function
-    Friend Function RefreshTradeList(Optional ByVal p1 As Object = Nothing) As Object
-        Return Nothing
-    End Function
     Friend Function GetTradeBeanFromLocalDB(Optional ByVal p1 As Object = Nothing) As Object
         Return Nothing
     End Function
     Friend Function SetNextValueFlag(Optional ByVal p1 As Object = Nothing) As Object
-        Return Nothing
-    End Function
-    Friend Function FillAfterLoad(Optional ByVal p1 As Object = Nothing) As Object
         Return Nothing
     End Function
 #End Region

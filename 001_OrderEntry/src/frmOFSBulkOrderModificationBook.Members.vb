@@ -6,6 +6,21 @@ Imports Utilities.UtilitiesHelper
 ''' </summary>
 Partial Class frmOFSBulkOrderModificationBook
 
+#Region "Start"
+    ''' <summary>Lays out the form and joins its handlers, which no Handles clause names.</summary>
+    Public Sub New()
+        InitializeComponent()
+        AddHandler Me.Load, AddressOf frmOrderBook_Load
+        AddHandler Me.Activated, AddressOf frmOfsOrderBook_Activated
+        AddHandler Me.KeyDown, AddressOf FormKeyDown
+        AddHandler Me.Closing, AddressOf OnClosed
+        AddHandler buttonCancel.Click, AddressOf QuitClicked
+        AddHandler buttonSave.Click, AddressOf EditOrderForm_Click
+        AddHandler VirtualListFast1.Click, AddressOf OrderList_Click
+        AddHandler chkCombinedBooklImprove.CheckedChanged, AddressOf ChkCombinedBooklImprove_CheckedChanged
+    End Sub
+#End Region
+
 #Region "The form's controls under the names of the other files"
     ''' <summary>The filter (search) control of the book.</summary>
     Private ReadOnly Property DefaultControl() As SearchControl.SearchControl

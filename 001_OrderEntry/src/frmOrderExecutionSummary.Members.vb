@@ -8,6 +8,63 @@ Imports Utilities.UtilitiesHelper
 ''' </summary>
 Partial Class frmOrderExecutionSummary
 
+#Region "Start"
+    ''' <summary>
+    ''' Builds the book's window, which no designer file holds: the search panel (search control,
+    ''' order number) at the top, the buttons below it, the list filling the rest; and joins the
+    ''' form's handlers, which no Handles clause names.
+    ''' </summary>
+    Public Sub New()
+        pnlSearch = New GUI.cmpPanel With {.Dock = DockStyle.Top, .Height = 150}
+        pnlSearchDetail = New GUI.cmpPanel With {.Dock = DockStyle.Fill}
+        ctlSearchControl = New SearchControl.SearchControl With {.Dock = DockStyle.Fill}
+        TableLayoutPanel2 = New TableLayoutPanel With {.Dock = DockStyle.Bottom, .Height = 26, .ColumnCount = 2, .RowCount = 1}
+        lblOrderNumber = New GUI.cmpLabel With {.Text = ExchangeColumns.strOrderIdEOS, .AutoSize = True}
+        txtOrderNumber = New GUI.cmpTextbox
+        TableLayoutPanel2.Controls.Add(lblOrderNumber, 0, 0)
+        TableLayoutPanel2.Controls.Add(txtOrderNumber, 1, 0)
+        pnlSearchDetail.Controls.Add(ctlSearchControl)
+        pnlSearchDetail.Controls.Add(TableLayoutPanel2)
+        pnlSearch.Controls.Add(pnlSearchDetail)
+
+        pnlSeach = New GUI.cmpPanel With {.Dock = DockStyle.Top, .Height = 32}
+        TableLayoutPanel3 = New TableLayoutPanel With {.Dock = DockStyle.Fill, .ColumnCount = 6, .RowCount = 1}
+        btnRefresh = New GUI.cmpButton With {.Text = "Refresh"}
+        btnEditorder = New GUI.cmpButton With {.Text = "Edit"}
+        btnDelete = New GUI.cmpButton With {.Text = "Cancel"}
+        btnDeleteAll = New GUI.cmpButton With {.Text = "Cancel All"}
+        btnResetFilters = New GUI.cmpButton With {.Text = "Reset"}
+        TableLayoutPanel3.Controls.AddRange(New Control() {btnRefresh, btnEditorder, btnDelete, btnDeleteAll, btnResetFilters})
+        pnlSeach.Controls.Add(TableLayoutPanel3)
+
+        lstListView.Dock = DockStyle.Fill
+        lstListView.View = View.Details
+        lstListView.FullRowSelect = True
+        sbpExecutedQty = New ToolStripStatusLabel
+        sbarStatusStrip.Items.Add(sbpExecutedQty)
+
+        Me.Controls.Add(lstListView)
+        Me.Controls.Add(pnlSeach)
+        Me.Controls.Add(pnlSearch)
+        Me.KeyPreview = True
+
+        ReDim m_arrColumnHeader(0)
+        m_mstrFilter = New String(7) {}
+        m_arrStrFilter = m_mstrFilter
+
+        AddHandler Me.Load, AddressOf frmOrderExecutionSummary_Load
+        AddHandler Me.Activated, AddressOf frmOrderExecutionSummary_Activated
+        AddHandler Me.KeyDown, AddressOf frmOrderExecutionSummary_KeyDown
+        AddHandler Me.FormClosing, AddressOf frmOrderExecutionSummary_FormClosing
+        AddHandler txtOrderNumber.Validated, AddressOf txtOrderNumber_Validated
+        AddHandler btnRefresh.Click, Sub() FindOrderSummary(False, False)
+        AddHandler btnEditorder.Click, Sub() EditOrder()
+        AddHandler btnDelete.Click, Sub() CancelOrderNew()
+        AddHandler btnDeleteAll.Click, Sub() CancelAllOrderNew()
+        AddHandler btnResetFilters.Click, Sub() ctlSearchControl.RefreshControls()
+    End Sub
+#End Region
+
 #Region "The book's list and search control under the names of the other files"
     ''' <summary>The one list of the book.</summary>
     Friend WithEvents lstListView As New InheritedList.InheritedVirtualListfast

@@ -618,12 +618,8 @@ Partial Class frmOFSBulkOrderModificationBook
     Friend NotInheritable Class OFSConstants
         Public Const STOP_LOSS_ORDER_VALIDITY As String = "STOP_LOSS_ORDER_VALIDITY"
     End Class
-    Friend NotInheritable Class ORDER_AFTER_MARKET_ORDER_FIX
-        Public Const ToUpper As String = "ToUpper"
-    End Class
-    Friend NotInheritable Class ORDER_GROSS_ORDER_EXCHANGE_VALUE_ESCAPED
-        Public Const ToUpper As String = "ToUpper"
-    End Class
+    Friend Const ORDER_AFTER_MARKET_ORDER_FIX As String = "ORDER_AFTER_MARKET_ORDER_FIX"
+    Friend Const ORDER_GROSS_ORDER_EXCHANGE_VALUE_ESCAPED As String = "ORDER_GROSS_ORDER_EXCHANGE_VALUE_ESCAPED"
     Friend Const EXECPTION_IN As String = "EXECPTION_IN"
     Friend Const EXECPTION_IN_APPLY_SCRIPWISE_MODIFY As String = "EXECPTION_IN_APPLY_SCRIPWISE_MODIFY"
     Friend IsFromAlgoModule As Boolean
@@ -668,9 +664,9 @@ Partial Class frmOFSBulkOrderModificationBook
     Friend Const OrdeBookNoRow As String = "OrdeBookNoRow"
     Friend Const OrdeBook As String = "OrdeBook"
     Friend g_blnOnClose As Boolean
-    Friend Function CloseApplication(Optional ByVal p1 As Object = Nothing) As Object
-        Return Nothing
-    End Function
+    Private Sub CloseApplication(ByVal pblnClose As Boolean)
+        If pblnClose Then Application.Exit()
+    End Sub
     Friend WithEvents GetFilterDropdownControl As New GUI.cmpCombobox
     Friend WithEvents GetFilterContainer As New GUI.cmpPanel
     Friend WithEvents tsbltCheckBoxRefresh As New System.Windows.Forms.ToolStripLabel

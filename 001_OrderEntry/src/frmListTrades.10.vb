@@ -1,5 +1,6 @@
 Option Explicit On
 
+Imports CommonDialog
 Imports System.Data.SqlClient
 Imports System.Runtime.InteropServices
 Imports GUI.GUI
@@ -599,7 +600,7 @@ Partial Public Class frmListTrades
         ' Runs only while filtering is on and refreshes the status text and totals on each change
         ' of visible items.
         ShowTotals(Nothing)
-        SetTotalBuySellQty(Nothing)
+        SetTotalBuySellQty()
     End Sub
 
     ''' <summary>

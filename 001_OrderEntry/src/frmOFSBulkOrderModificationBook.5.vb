@@ -550,7 +550,7 @@ Partial Public Class frmOFSBulkOrderModificationBook
                 'here we are placing check on Action wheather its buy or sell(buy/sell)
                 If (strAction = Constants.MarketWatch.MARKET_BUY) Then
                     arrStrModifyOrdIndividualFlag(1) = Constants.Orders.STATUS_APPROVED
-                    Dim strResponseStr As String = general.SendRequestToServer(Constants.Order.APPROVE_REJECT_NEGO_SERVLET_NAME, arrStrModifyOrdIndividual, arrStrModifyOrdIndividualFlag, False, Nothing, False, Constants.General.EMPTY_STRING)
+                    Dim strResponseStr As String = general.SendRequestToServer(Constants.Orders.APPROVE_REJECT_NEGO_SERVLET_NAME, arrStrModifyOrdIndividual, arrStrModifyOrdIndividualFlag, False, Nothing, False, Constants.General.EMPTY_STRING)
 
                     'Response Starts with OK after successfull updation on server
                     If strResponseStr.StartsWith(Constants.General.OK) Then
@@ -603,7 +603,7 @@ Partial Public Class frmOFSBulkOrderModificationBook
                 'here we are placing check on Action wheather its buy or sell(buy/sell)
                 If (strAction = Constants.MarketWatch.MARKET_BUY) Then
                     arrStrModifyOrdIndividualFlag(1) = Constants.Orders.STATUS_REJECT
-                    Dim strResponseStr As String = general.SendRequestToServer(Constants.Order.APPROVE_REJECT_NEGO_SERVLET_NAME, arrStrModifyOrdIndividual, arrStrModifyOrdIndividualFlag, False, Nothing, False, Constants.General.EMPTY_STRING)
+                    Dim strResponseStr As String = general.SendRequestToServer(Constants.Orders.APPROVE_REJECT_NEGO_SERVLET_NAME, arrStrModifyOrdIndividual, arrStrModifyOrdIndividualFlag, False, Nothing, False, Constants.General.EMPTY_STRING)
                     'Response Starts with OK after successfull updation on server
                     If strResponseStr.StartsWith(Constants.General.OK) Then
                         objOrderList.SetModifiedValueToRecord(Constants.Orders.MODIFIED_VAL_STS_APPROVED_BY_TRADER, intArrIndexArr(0), intColIndeinitialStatus, False, True)
@@ -655,7 +655,7 @@ Partial Public Class frmOFSBulkOrderModificationBook
                 'here we are placing check on Action wheather its buy or sell(buy/sell)
                 If (strAction = Constants.MarketWatch.MARKET_BUY) Then
                     arrStrModifyOrdIndividualFlag(1) = Constants.Orders.STATUS_NEGOTIABLE_CANCELLED
-                    Dim strResponseStr As String = general.SendRequestToServer(Constants.Order.APPROVE_REJECT_NEGO_SERVLET_NAME, arrStrModifyOrdIndividual, arrStrModifyOrdIndividualFlag, False, Nothing, False, Constants.General.EMPTY_STRING)
+                    Dim strResponseStr As String = general.SendRequestToServer(Constants.Orders.APPROVE_REJECT_NEGO_SERVLET_NAME, arrStrModifyOrdIndividual, arrStrModifyOrdIndividualFlag, False, Nothing, False, Constants.General.EMPTY_STRING)
                     'Response Starts with OK after successfull updation on server
                     If strResponseStr.StartsWith(Constants.General.OK) Then
                         objOrderList.SetModifiedValueToRecord(Constants.Orders.MODIFIED_VAL_STS_APPROVED_BY_TRADER, intArrIndexArr(0), intColIndeinitialStatus, False, True)
@@ -720,7 +720,7 @@ Partial Public Class frmOFSBulkOrderModificationBook
             End If
             Dim intOption As DialogResult = ShowMessage(Me, ScreenMessage.USER_SURE_MODIFY, Me.Text, ApplicationName, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
             If intOption = DialogResult.Yes Then
-                arrStrEditOrdIndividual(0) = Constants.Order.ORDER_ID
+                arrStrEditOrdIndividual(0) = Constants.Orders.ORDER_ID
                 ' GetOrderId joins every checked id, so all of them are changed at once.
                 arrStrEditOrdIndividualVal(0) = GetOrderId(False)
                 arrStrEditOrdIndividual(1) = Constants.OrderBean.f_Price

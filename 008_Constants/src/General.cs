@@ -1245,7 +1245,7 @@ namespace Constants
     /// The codes of the broadcasts, the text before a broadcast's first separator: a contract's
     /// market watch fields, and its open interest.
     /// </summary>
-    public static class MessageIdentifiers
+    public static partial class MessageIdentifiers
     {
         public const String MESSAGE_MARKET_WATCH_TEXT = "61";
         public const String MESSAGE_OPEN_INTEREST_TEXT = "70";

@@ -5,7 +5,7 @@ namespace Constants
     /// <summary>
     /// Request names, message field keys and fixed values used when entering and changing orders.
     /// </summary>
-    public class Orders
+    public partial class Orders
     {
         public static String SERVLET_NAME_PRE_EDIT_ORDER = a.b.묤뭖();
         /// <summary>

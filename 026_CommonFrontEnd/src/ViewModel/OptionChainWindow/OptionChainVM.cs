@@ -226,14 +226,15 @@ namespace CommonFrontEnd.ViewModel.OptionChainWindow
             isPutChecked = false;
         }
 
-        /// <summary>A double click on a call column selects the call of the row; elsewhere, the put.</summary>
+        /// <summary>A double click on a put column selects the put of the row; elsewhere, the call.</summary>
         public void DataGridDoubleClick_OptionChainNew(object sender, MouseButtonEventArgs e)
         {
             SelectedItemOptionChain = optDataGrid.SelectedItem as OptionChainModel;
             isFutureChecked = false;
             string lstrHeader = optDataGrid.CurrentCell.Column?.Header?.ToString();
-            isCallChecked = SelectedItemOptionChain != null && (lstrHeader == null || lstrHeader.StartsWith("CALL"));
-            isPutChecked = SelectedItemOptionChain != null && !isCallChecked;
+            bool lblnPut = lstrHeader != null && (lstrHeader.StartsWith("Put") || lstrHeader == nameof(OptionChainModel.PLTP));
+            isPutChecked = SelectedItemOptionChain != null && lblnPut;
+            isCallChecked = SelectedItemOptionChain != null && !lblnPut;
         }
     }
 }

@@ -312,13 +312,13 @@ Partial Public Class frmListOrders
 
                     If objBS IsNot Nothing Then
                         If CStr(objBS).Trim.ToUpper = strKey_BUY Then
-                            CurrentSession.HostForm.OrderSentShowBroadCastMsg(Constants.Message.MSG_NOTIFICATION_CANCEL_ORDER_PLACED, strKey_No)
+                            CurrentSession.HostForm.OrderSentShowBroadCastMsg(MSG_NOTIFICATION_CANCEL_ORDER_PLACED, strKey_No)
                         Else
-                            CurrentSession.HostForm.OrderSentShowBroadCastMsg(Constants.Message.MSG_NOTIFICATION_CANCEL_ORDER_PLACED, Constants.TradeExecutionStrings.SELL_BROADCAST_FLAG)
+                            CurrentSession.HostForm.OrderSentShowBroadCastMsg(MSG_NOTIFICATION_CANCEL_ORDER_PLACED, Constants.TradeExecutionStrings.SELL_BROADCAST_FLAG)
                         End If
 
                     Else
-                        CurrentSession.HostForm.OrderSentShowBroadCastMsg(Constants.Message.MSG_NOTIFICATION_CANCEL_ORDER_PLACED, strKey_Empty)
+                        CurrentSession.HostForm.OrderSentShowBroadCastMsg(MSG_NOTIFICATION_CANCEL_ORDER_PLACED, strKey_Empty)
                     End If
                 End If
 

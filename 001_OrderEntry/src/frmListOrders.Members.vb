@@ -319,7 +319,7 @@ Partial Public Class frmListOrders
         Public Const GetDefaultSeriesString As String = ""
         ''' <summary>No exchange, market, segment or token chosen.</summary>
         Public Const GetDefaultToken As String = "0"
-        Public Const GetAllString As String = "ALL"
+        Public Const GetAllString As String = Constants.General.ALL
         Public Const GetDefaultStrikeString As String = "0"
         Public Const GetMinStrikeString As String = "-1"
         Public Const GetContractGroupString As String = ""
@@ -936,18 +936,18 @@ Partial Public Class frmListOrders
     Private Const RECORD_DIVIDER As String = Delimiters.RecordDelimiter
     Private Const strKey_Zero As String = "0"
     Private Const strKey_No As String = "N"
-    Private Const STR_Y As String = "Y"
+    Private Const STR_Y As String = Constants.General.STR_Y
     Private Const strKey_False As String = "False"
     Private Const strKey_BUY As String = "BUY"
     Private Const strKey_BS As String = "B/S"
-    Private Const SUCCESS_CODE As String = "0"
-    Private Const SOCKET_FLAG_SUCCESS As String = "0"
-    Private Const SUCCESS_FLAG_DOT As String = "0"
+    Private Const SUCCESS_CODE As String = Constants.General.SUCCESS_FLAG
+    Private Const SOCKET_FLAG_SUCCESS As String = Constants.General.SUCCESS_FLAG
+    Private Const SUCCESS_FLAG_DOT As String = Constants.General.SUCCESS_FLAG
     Private Const FAILURE_FLAG_TWO As String = "2"
     Private Const MODIFY_ORDER_ERROR_CODE As String = "1"
     Private Const constGCAll As String = "ALL"
     Private Const ALL_OBJECT As String = "ALL"
-    Private Const OWN As String = "OWN"
+    Private Const OWN As String = Constants.General.OWN
     Private Const Customer As String = "CUSTOMER"
     Private Const CODEWH As String = "WH"
     Private Const M_STR_DATAUNAKWN As String = "UNKNOWN"
@@ -968,14 +968,10 @@ Partial Public Class frmListOrders
     Private Const IS_OPERATOR As String = " IS "
     Private Const GREATERTHAN_OPR As String = " >= "
     Private Const LESSTHAN_OPR As String = " <= "
-    Private Const MKT_EQUITY As String = Constants.General.MKT_EQUITY
-    Private Const MKT_EGR As String = "EGR"
-    Private Const MKT_DERIVATIVE As String = "DERIVATIVE"
-    Private Const EX_NCDEX As String = "NCDEX"
     Private Const MKT_COMMODITIES_VALUE As String = Constants.General.MKT_COMMODITIES_VALUE
-    Private Const EX_MCX_VALUE As String = "MCX"
-    Private Const EX_DGCX_VALUE As String = "DGCX"
-    Private Const EQUITY As String = "EQ"
+    Private Const EX_MCX_VALUE As String = Constants.General.EX_MCX_VALUE
+    Private Const EX_DGCX_VALUE As String = Constants.General.EX_DGCX_VALUE
+    Private Const EQUITY As String = StringConstants.EQUITY
     Private Const MKT_STRING_NORMAL As String = "NORMAL"
     Private Const MKT_STRING_SPOT As String = "SPOT"
     Private Const PRODUCT_TYPE_F_AND_O As String = "F&O"
@@ -988,11 +984,11 @@ Partial Public Class frmListOrders
     Private Const constFuncCodeGetExecutedOrd As String = "GetExecutedOrders"
     Private Const constFuncCodeGetAuction As String = "GetAuctionOrders"
     Private Const constFuncCodeGetOrdLogFlt As String = "GetOrderLog"
-    Private Const SCREEN_LIST_ORDER As String = "frmListOrders"
     Private Const _TokenColumnName As String = "TOKEN"
     Private Const OE_QUANTITY As String = "Quantity"
     Private Const OE_LIMIT_PRICE As String = "LimitPrice"
     Private Const GetDateFilter As String = "HH:mm:ss"
+    Private Const MSG_NOTIFICATION_CANCEL_ORDER_PLACED As String = "Cancellation of the order placed at "
     Private Const ORDERFAILED As String = "Order failed"
     Private Const ORDEREDITENTERED As String = "Order modification entered at "
     Private Const M_STR_ORDER_EDIT_BROKER As String = "B"
@@ -1199,7 +1195,16 @@ Partial Public Class frmListOrders
     Private strGroupEntity As String = ""
     Private PENDING_STATUS_INDEX As String = "0"
     Private ORDER_ENTRY_CONFIRMATION As Integer = 0
-    Private USER_TYPE_NORMAL As Integer = 0
+    Private ReadOnly Property USER_TYPE_NORMAL As Integer
+        Get
+            Return Constants.UserBean.USER_TYPE_NORMAL
+        End Get
+    End Property
+    Private ReadOnly Property SCREEN_LIST_ORDER As String
+        Get
+            Return Constants.ScreenConstants.SCREEN_LIST_ORDER
+        End Get
+    End Property
 #End Region
 
 #Region "Controls the layout lacks"

@@ -1195,6 +1195,12 @@ Partial Public Class frmListOrders
     Private strGroupEntity As String = ""
     Private PENDING_STATUS_INDEX As String = "0"
     Private ORDER_ENTRY_CONFIRMATION As Integer = 0
+    ''' <summary>The NCDEX exchange's name, as the exchange table sets it at the start.</summary>
+    Private ReadOnly Property EX_NCDEX As String
+        Get
+            Return Constants.General.EX_NCDEX
+        End Get
+    End Property
     Private ReadOnly Property USER_TYPE_NORMAL As Integer
         Get
             Return Constants.UserBean.USER_TYPE_NORMAL

@@ -107,6 +107,18 @@ Partial Public Class frmListOrders
             Return cmpaccntdetails
         End Get
     End Property
+    ''' <summary>The list, as the windows that filter the book give it the focus.</summary>
+    Friend ReadOnly Property FocusOnGrid As InheritedList.InheritedVirtualListfast
+        Get
+            Return vsvlistOrders
+        End Get
+    End Property
+    ''' <summary>The quick search bar, which the masters window hides when it holds the book.</summary>
+    Friend ReadOnly Property pnlFind As GUI.cmpPanel
+        Get
+            Return cmppnlquicksearch
+        End Get
+    End Property
     ''' <summary>The combined book check box of the window.</summary>
     Private ReadOnly Property chkCombinedBook As GUI.cmpCheckbox
         Get
@@ -355,7 +367,7 @@ Partial Public Class frmListOrders
         Public Shared HashStocksDetailsInfo As New Hashtable
         Public Shared ReadOnly Property ApplicationTitle As String
             Get
-                Return Application.ProductName
+                Return GUI.Constants.MY_TITLE
             End Get
         End Property
         Public Shared ReadOnly Property HostForm As frmMDI
@@ -1214,6 +1226,7 @@ Partial Public Class frmListOrders
 #End Region
 
 #Region "Controls the layout lacks"
+    Friend WithEvents CmpButton1 As New GUI.cmpButton
     Private WithEvents txtActualsBuy As New GUI.cmpTextbox
     Private WithEvents txtActualsSell As New GUI.cmpTextbox
     Private WithEvents txtEditOrderLock As New GUI.cmpTextbox

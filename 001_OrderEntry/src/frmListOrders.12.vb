@@ -375,7 +375,7 @@ Partial Public Class frmListOrders
     End Sub
 
     Private Sub FormListOrder_GotFocus(ByVal sender As System.Object,
-                                           ByVal e As System.EventArgs)
+                                           ByVal e As System.EventArgs) Handles Me.GotFocus
         lvwOrderList.Focus()
         ' Selects the first row when none is selected, so keyboard actions on this screen have a
         ' row to act on.

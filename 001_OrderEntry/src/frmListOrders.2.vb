@@ -445,7 +445,7 @@ Partial Public Class frmListOrders
         Return False
     End Function
 
-    Private Sub chkCombinedBook_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub chkCombinedBook_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkShowCombinedBook.CheckedChanged
         SetCombinedBookView(chkCombinedBook.Checked)
     End Sub
 

@@ -192,7 +192,7 @@ Partial Public Class frmListOrders
 #End Region
 
 
-    Private Sub ObjListOrd_KeyDown(ByVal sender As Object, ByVal eExKey As System.Windows.Forms.KeyEventArgs)
+    Private Sub ObjListOrd_KeyDown(ByVal sender As Object, ByVal eExKey As System.Windows.Forms.KeyEventArgs) Handles vsvlistOrders.KeyDown
         If eExKey.KeyCode = Keys.Escape OrElse eExKey.KeyCode = Keys.Delete Then
 
             g_blnIsCellEdit = False

@@ -7,8 +7,10 @@ Imports Utilities.UtilitiesHelper
 ''' The rest of the order book that its partial files read: the controls, lists and windows they
 ''' name under other names than the ones the layout gives them, the program's session, user and
 ''' exchange tables under the names these files use, and the fields, texts and column names that
-''' no file declared.
+''' no file declared. Made by the designer's pattern: its constructor lays the window out
+''' (InitializeComponent), which nothing called.
 ''' </summary>
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Public Class frmListOrders
 
 #Region "Controls under the names the code uses"

@@ -148,6 +148,12 @@ Partial Public Class frmListOrders
             Return gfrmMDIMain
         End Get
     End Property
+    ''' <summary>The main window, whose idle timer a refresh of the book resets.</summary>
+    Private ReadOnly Property M_OBJLASTREFTIME As frmMDI
+        Get
+            Return gfrmMDIMain
+        End Get
+    End Property
     Private ReadOnly Property GenericTransfer As frmMDI
         Get
             Return gfrmMDIMain
@@ -1281,7 +1287,6 @@ Partial Public Class frmListOrders
     Private frmFastOrderEntry As frmFastOrderEntryPanel
     Private frmFloatingOrder_F As frmFloatingOrder
     Private frmFloatingOrder_Refence As frmFloatingOrder
-    Private M_OBJLASTREFTIME As frmListOrders
     Private g_sqlConn_Transaction As SqlClient.SqlConnection
     Private g_sqlConn_Transaction_1 As SqlClient.SqlConnection
 #End Region

@@ -624,26 +624,29 @@ Partial Public Class frmListOrders
         End If
         PopulateOrdersList(pstrResult)
     End Sub
-    ''' <summary>The ids of the chosen orders (the checked ones where the list shows check boxes, else the selected ones), comma separated.</summary>
-    Private Function GetSelectedOEID(ByVal pblnChecked As Boolean) As String
-        Dim lintColumn As Integer = vsvlistOrders.GetColumnIndex(Constants.Orders.OE_ID)
-        Dim lobjIds As New List(Of String)
+    ''' <summary>A column's values in the chosen rows: the checked ones where asked and the list shows check boxes, else the selected ones.</summary>
+    Private Function GetChosenValues(ByVal pstrColumn As String, ByVal pblnChecked As Boolean) As List(Of String)
+        Dim lobjValues As New List(Of String)
+        Dim lintColumn As Integer = vsvlistOrders.GetColumnIndex(pstrColumn)
         Dim lobjItems As ArrayList = If(pblnChecked AndAlso vsvlistOrders.CheckBoxes, vsvlistOrders.CheckedItems, vsvlistOrders.SelectedItems)
-        If lintColumn < 0 OrElse lobjItems Is Nothing Then Return String.Empty
+        If lintColumn < 0 OrElse lobjItems Is Nothing Then Return lobjValues
         For Each lobjItem As ListViewItem In lobjItems
-            lobjIds.Add(lobjItem.SubItems(lintColumn).Text.Trim)
+            lobjValues.Add(lobjItem.SubItems(lintColumn).Text.Trim)
         Next
-        Return String.Join(CHR_COMMA, lobjIds)
+        Return lobjValues
+    End Function
+    ''' <summary>The ids of the chosen orders, comma separated.</summary>
+    Private Function GetSelectedOEID(ByVal pblnChecked As Boolean) As String
+        Return String.Join(CHR_COMMA, GetChosenValues(Constants.Orders.OE_ID, pblnChecked))
     End Function
     ''' <summary>The order ids a cancellation sends: all the orders of the book or the chosen ones.</summary>
     Private Function BuildDELMessage(ByVal pblnAll As Boolean) As String
         If pblnAll Then Return GetAllOEIDs()
         Return GetSelectedOEID(True)
     End Function
-    ''' <summary>The book type chosen in the filter.</summary>
-    Private Function GetView(ByVal pblnAll As Boolean) As String
-        If pblnAll OrElse cmbbooktype.SelectedIndex < 0 Then Return GeneralClass.GetDefaultToken
-        Return CStr(cmbbooktype.SelectedIndex)
+    ''' <summary>The id of the order a cancellation names: the chosen order's.</summary>
+    Private Function GetView(ByVal pblnChecked As Boolean) As String
+        Return GetSelectedOEID(pblnChecked)
     End Function
     ''' <summary>The same requests, sent through the order server.</summary>
     Private Sub AddToIncomingQueue(ByVal pstrServlet As String, ByVal pstrParameters() As String, ByVal pstrValues() As String, ByVal pblnSecure As Boolean, ByVal pstrAction As String, ByVal pstrOrderNumber As String)
@@ -838,14 +841,17 @@ Partial Public Class frmListOrders
     Private Sub SetScrollTrue()
         vsvlistOrders.Scrollable = True
     End Sub
-    ''' <summary>Cancels the chosen order through the order connection.</summary>
+    ''' <summary>Cancels the chosen orders through the broadcast connection by their trade numbers; False when it cannot.</summary>
     Private Function CancelOrderViaSocket() As Boolean
-        CancelOrderNew()
-        Return True
+        Return CancelParams(GetTraAnno(False), strKey_Empty)
     End Function
-    ''' <summary>The transaction code of the chosen order.</summary>
-    Private Function GetTraAnno(ByVal pblnAll As Boolean) As String
-        Return vsvlistOrders.GetSelectedValue(Constants.Orders.OE_TRANSCODE)
+    ''' <summary>The trade numbers of the chosen orders, each followed by a pipe.</summary>
+    Private Function GetTraAnno(ByVal pblnChecked As Boolean) As String
+        Dim lobjNumbers As New System.Text.StringBuilder
+        For Each lstrNumber As String In GetChosenValues(strKey_TRADE_NO, pblnChecked)
+            lobjNumbers.Append(lstrNumber).Append(strKey_Pipe)
+        Next
+        Return lobjNumbers.ToString
     End Function
     ''' <summary>Sends a new limit price for several orders through the order connection; False when it is not connected or the server refuses.</summary>
     Private Function EnableMultiOrdersEdit(ByVal pstrOrderIds As String, ByVal pstrQuantity As String, ByVal pstrLimitPrice As String, ByVal pstrExchange As String, ByVal pstrMarket As String) As Boolean

@@ -830,9 +830,9 @@ Partial Public Class frmListOrders
     Private Sub setTaskbarItemClicked(ByVal pblnHide As Boolean)
         If pblnHide Then Me.Hide()
     End Sub
-    ''' <summary>The list's columns are read before a request.</summary>
-    Private Sub InitializeETIScreens(ByVal pblnForce As Boolean)
-        setColumnOrder()
+    ''' <summary>The positions of the list's columns are read again when asked.</summary>
+    Private Sub InitializeETIScreens(ByVal pblnReadColumns As Boolean)
+        If pblnReadColumns Then setColumnOrder()
     End Sub
     ''' <summary>A message of the notification handling, in the window's status bar.</summary>
     Private Sub mDisplayMessage(ByVal pstrMessage As String)
@@ -861,9 +861,13 @@ Partial Public Class frmListOrders
         Dim lobjReply As New RecordHelper(GetDataFromInteractiveServer(Constants.Orders.SERVLET_NAME_EDIT_ORDER, lstrNames, lstrValues))
         Return lobjReply.getField(0, 0) = SOCKET_FLAG_SUCCESS
     End Function
-    ''' <summary>F5 lists the book again.</summary>
+    ''' <summary>F5 shows the book's filter: the docked contents of the window, or its filter panel where it docks none.</summary>
     Private Sub OnF5Key(ByVal pobjDockManager As Object, ByVal pblnDocked As Boolean)
-        ListOrder()
+        If pobjDockManager IsNot Nothing Then
+            pobjDockManager.ShowAllContents()
+        Else
+            pnltop.Visible = True
+        End If
     End Sub
     ''' <summary>The account prefix of the broker's back office.</summary>
     Private Function CURRENT_PREFIX() As String
@@ -1289,7 +1293,7 @@ Partial Public Class frmListOrders
     Private SelectedOrderExchange As String
     Private strSortedWindow As String
     Private g_blnIsCellEdit As Boolean
-    Private g_blnIsCellEditStarted As Boolean
+    Private g_blnIsCellEditStarted As Integer
     Private frmFastOrderEntry As frmFastOrderEntryPanel
     Private frmFloatingOrder_F As frmFloatingOrder
     Private frmFloatingOrder_Refence As frmFloatingOrder

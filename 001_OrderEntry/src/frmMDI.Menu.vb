@@ -404,6 +404,10 @@ Partial Public Class frmMDI
     Private Sub mntDisConnect_Click()
         LogOut(LOG_OUT.AFTER_LOGIN_SHOW_LOGIN, String.Empty, True)
     End Sub
+    ''' <summary>The ribbon's log-out: back to the login, once the user agrees.</summary>
+    Private Sub LogOut()
+        LogOut(LOG_OUT.AFTER_LOGIN_SHOW_LOGIN, String.Empty, True)
+    End Sub
     Private Sub GUI001_10_02_2()
         WindowState = FormWindowState.Minimized
     End Sub
@@ -482,6 +486,10 @@ Partial Public Class frmMDI
     ''' <summary>
     ''' A useful link of the ribbon opens its address in the system's browser.
     ''' </summary>
+    ''' <summary>The provider's web site (the About window's link) opens in the system's browser.</summary>
+    Public Sub OpenWebSite()
+        DoUsefullMenuClicks(GUI.Constants.WEB_SITE_LINK_NAME, GUI.Constants.WEB_SITE)
+    End Sub
     Private Sub DoUsefullMenuClicks(ByVal lstrLinkName As String, ByVal lstrUrlToOpen As String)
         Try
             Process.Start(lstrUrlToOpen)

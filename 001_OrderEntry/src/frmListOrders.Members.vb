@@ -1225,10 +1225,15 @@ Partial Public Class frmListOrders
     Private strGroupEntity As String = ""
     Private PENDING_STATUS_INDEX As String = "0"
     Private ORDER_ENTRY_CONFIRMATION As Integer = 0
-    ''' <summary>The NCDEX exchange's name, as the exchange table sets it at the start.</summary>
+    ''' <summary>The names of the NCDEX and ZALVITRO exchanges, as the exchange table sets them at the start.</summary>
     Private ReadOnly Property EX_NCDEX As String
         Get
             Return Constants.General.EX_NCDEX
+        End Get
+    End Property
+    Private ReadOnly Property EX_ZALVITRO As String
+        Get
+            Return Constants.General.EX_ZALVITRO
         End Get
     End Property
     Private ReadOnly Property USER_TYPE_NORMAL As Integer

@@ -10,6 +10,7 @@ Partial Class frmOFSBulkOrderModificationBook
     ''' <summary>Lays out the form and joins its handlers, which no Handles clause names.</summary>
     Public Sub New()
         InitializeComponent()
+        CF_MasterBank.objOrderBook = VirtualListFast1
         AddHandler Me.Load, AddressOf frmOrderBook_Load
         AddHandler Me.Activated, AddressOf frmOfsOrderBook_Activated
         AddHandler Me.KeyDown, AddressOf FormKeyDown
@@ -238,13 +239,21 @@ Partial Class frmOFSBulkOrderModificationBook
         End Get
     End Property
 
-    Private NotInheritable Class CF_MasterBank
-        Public Shared DiscloseQty_Enabled As Boolean
-        Public Shared AllOrNone_Enabled As Boolean
-        Public Shared objOrderBook As InheritedList.InheritedVirtualListfast
-        Public Shared SbWql As Object
-        Public Shared Broadcastor As Object
+    ''' <summary>The order book the incoming orders are written to, with its remarks and its order entry options.</summary>
+    Private NotInheritable Class MasterBank
+        Public DiscloseQty_Enabled As Boolean
+        Public AllOrNone_Enabled As Boolean
+        Public objOrderBook As InheritedList.InheritedVirtualListfast
+        Public SbWql As New List(Of String)
+        ''' <summary>The exchange and market ids of the broadcasts.</summary>
+        Public ReadOnly Property Broadcastor() As UtilityEMS
+            Get
+                Return modMDI.gobjUtilityEMS
+            End Get
+        End Property
     End Class
+
+    Private ReadOnly CF_MasterBank As New MasterBank
 
     Private NotInheritable Class Token
         Public Const INVALID_TOKEN As String = "-1"
@@ -699,7 +708,7 @@ Partial Class frmOFSBulkOrderModificationBook
     Friend Function ModifyExistingRowInOrder(Optional ByVal p1 As Object = Nothing) As Object
         Return Nothing
     End Function
-    Friend mEnOrderBookTypeMessage As Object
+    Private mEnOrderBookTypeMessage As New List(Of String)
     Friend Function GetOrderBeanFromLocalDb(Optional ByVal p1 As Object = Nothing) As Object
         Return Nothing
     End Function

@@ -589,17 +589,21 @@ Partial Public Class frmListNetPosition
     End Function
 
     Friend NotInheritable Class Renmerioglobal
-        Public Shared ProcessAutoLogout As Object
-        Public Shared ServerRunTilEODSession As Object
+        Public Shared ProcessAutoLogout As Boolean
+        Public Shared ServerRunTilEODSession As Boolean
         Public Shared g_bIsDesktopMode As Boolean
         Public Shared g_bSendViaOrderServer As Boolean
-        Public Shared g_blnEnableEvents As Object
-        Public Shared g_blnSessionLogout As Object
+        Public Shared g_blnEnableEvents As Boolean
+        Public Shared g_blnSessionLogout As Boolean
         Public Shared g_clsObjExchDef As Object
-        Public Shared g_fmActiveForms As Object
-        Public Shared g_mainWindow As Object
-        Public Shared g_maps As Object
-        Public Shared m_blnSquareOffConfirmation As Object
+        Public Shared g_fmActiveForms As New List(Of Form)
+        Public Shared ReadOnly Property g_mainWindow As frmMDI
+            Get
+                Return Global.큕.Globals.MainForm
+            End Get
+        End Property
+        Public Shared m_blnSquareOffConfirmation As Boolean
+        Public Shared g_maps As New g_maps
     End Class
 
     Private Function ResetParameters(ParamArray ByVal args() As Object) As Object
@@ -756,7 +760,7 @@ Partial Public Class frmListNetPosition
         Return Nothing
     End Function
 
-    Friend _currentSymbol As Object
+    Friend _currentSymbol As String = "_currentSymbol"
 
     Private Function _getHeaderData(ParamArray ByVal args() As Object) As Object
         Return Nothing
@@ -770,21 +774,21 @@ Partial Public Class frmListNetPosition
         Return Nothing
     End Function
 
-    Friend adversitySign As Object
+    Friend adversitySign As String = "adversitySign"
 
-    Friend adversitycompare As Object
+    Friend adversitycompare As String = "adversitycompare"
 
-    Friend adversityend As Object
+    Friend adversityend As String = "adversityend"
 
-    Friend adversityparameter As Object
+    Friend adversityparameter As String = "adversityparameter"
 
-    Friend adversitypercentage As Object
+    Friend adversitypercentage As String = "adversitypercentage"
 
-    Friend adversitystar As Object
+    Friend adversitystar As String = "adversitystar"
 
-    Friend adversitystarend As Object
+    Friend adversitystarend As String = "adversitystarend"
 
-    Friend adversitysuffix As Object
+    Friend adversitysuffix As String = "adversitysuffix"
 
     Friend blnNetPositionActivated As Boolean
 
@@ -841,9 +845,9 @@ Partial Public Class frmListNetPosition
         End Get
     End Property
 
-    Friend defaultStr As Object
+    Friend defaultStr As String = "defaultStr"
 
-    Friend failure As Object
+    Friend failure As String = "failure"
 
     Friend flgFromColumnResize As Boolean
 
@@ -861,7 +865,23 @@ Partial Public Class frmListNetPosition
 
     Friend g_isNetPosition As Boolean
 
-    Friend g_maps As Object
+    Friend NotInheritable Class g_maps
+        Public Shared Function DisplayMessage(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Shared Function QuerySendRequest(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Shared Function SendOrderRequest(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Shared Function ActivateWindow(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Shared Function ChangeSearchOptionSR(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
 
     Friend g_strApplicationPath As String
 
@@ -907,7 +927,7 @@ Partial Public Class frmListNetPosition
         End Get
     End Property
 
-    Friend loading As Object
+    Friend WithEvents loading As New System.Windows.Forms.Timer
 
     ''' <summary>The form's list, under the name this code uses.</summary>
     Private ReadOnly Property lstVIEWLIST As InheritedList.InheritedVirtualListfast
@@ -930,7 +950,7 @@ Partial Public Class frmListNetPosition
         End Get
     End Property
 
-    Friend m_timerSymRefresh As Object
+    Friend WithEvents m_timerSymRefresh As New System.Windows.Forms.Timer
 
     Friend mdblBuy_Excercise_Amount As Double
 
@@ -1004,9 +1024,10 @@ Partial Public Class frmListNetPosition
         End Get
     End Property
 
-    Friend objScriptMaster As Object
+    Friend NotInheritable Class objScriptMaster
+        Public Shared ScriptDetails As Object
+    End Class
 
-    Friend objUserBean As Object
 
     ''' <summary>The form's list, under the name this code uses.</summary>
     Private ReadOnly Property olvListNetPosition As InheritedList.InheritedVirtualListfast
@@ -1017,11 +1038,16 @@ Partial Public Class frmListNetPosition
 
     Friend WithEvents pnlViewBy As New GUI.cmpPanel
 
-    Friend rm As Object
+    ''' <summary>The window's texts by name; each is a placeholder made from its name.</summary>
+    Friend NotInheritable Class rm
+        Public Shared Function GetString(ByVal pstrName As String) As String
+            Return pstrName
+        End Function
+    End Class
 
     Friend scriptConn As Object
 
-    Friend star As Object
+    Friend star As String = "star"
 
     Friend strApplicationName As String
 
@@ -1031,9 +1057,23 @@ Partial Public Class frmListNetPosition
 
     Friend WithEvents tsslNetMTMPL As New System.Windows.Forms.ToolStripStatusLabel
 
-    Friend utilitiesModule As Object
+    Friend NotInheritable Class utilitiesModule
+        Public Shared Function GetMessageConnection(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Shared Function GetUtilities(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Shared Function SendOrder(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Shared LoginValues As Object
+        Public Shared RequestType As Object
+        Public Shared ShowBoth As Object
+        Public Shared SocketData As Object
+    End Class
 
-    Friend value_EXCHANGE_EMPTY As Object
+    Friend value_EXCHANGE_EMPTY As String = "value_EXCHANGE_EMPTY"
 
     ''' <summary>The form's list, under the name this code uses.</summary>
     Private ReadOnly Property vstlListNetPosition As InheritedList.InheritedVirtualListfast

@@ -84,7 +84,7 @@ Partial Public Class frmListNetPosition_TradeWise
 
     Friend Const BEP As String = "BEP"
 
-    Friend BOLTMode As Object
+    Friend BOLTMode As Boolean
 
     Friend Const BP_INSTR_DELIMITER1 As String = "BP_INSTR_DELIMITER1"
 
@@ -130,7 +130,7 @@ Partial Public Class frmListNetPosition_TradeWise
         Return Nothing
     End Function
 
-    Friend ComboText As Object
+    Friend ComboText As String = "ComboText"
 
     Friend NotInheritable Class ConfigurationConstants
         Public Const ENABLE_FUTURES_CONTRACT_NETPOS As String = "ENABLE_FUTURES_CONTRACT_NETPOS"
@@ -240,7 +240,7 @@ Partial Public Class frmListNetPosition_TradeWise
         Return Nothing
     End Function
 
-    Friend IntraDayAll As Object
+    Friend IntraDayAll As String = "IntraDayAll"
 
     Private Function IsFromMemoryStock(ParamArray ByVal args() As Object) As Object
         Return Nothing
@@ -304,13 +304,13 @@ Partial Public Class frmListNetPosition_TradeWise
 
     Friend Const LABEL_TRADE_PRICE As String = "LABEL_TRADE_PRICE"
 
-    Friend LastRecordMessageIndicator As Object
+    Friend LastRecordMessageIndicator As String = "LastRecordMessageIndicator"
 
     Private Function LoadMessage(ParamArray ByVal args() As Object) As Object
         Return Nothing
     End Function
 
-    Friend LoginId As Object
+    Friend LoginId As String = "LoginId"
 
     Friend Const MKT_CURRENCY_VALUE As String = Constants.General.MKT_CURRENCY_VALUE
 
@@ -325,13 +325,13 @@ Partial Public Class frmListNetPosition_TradeWise
         End Get
     End Property
 
-    Friend NetPosTempName As Object
+    Friend NetPosTempName As String = "NetPosTempName"
 
-    Friend NetPositionScriptFilter As Object
+    Friend NetPositionScriptFilter As String = "NetPositionScriptFilter"
 
-    Friend NotAuthorizedMessage As Object
+    Friend NotAuthorizedMessage As String = "NotAuthorizedMessage"
 
-    Friend NotAvailable As Object
+    Friend NotAvailable As String = "NotAvailable"
 
     Friend Const OPTION_TYPE_BLANK As String = "OPTION_TYPE_BLANK"
 
@@ -360,7 +360,7 @@ Partial Public Class frmListNetPosition_TradeWise
 
     Friend Const RS As String = "RS"
 
-    Friend RecentAll As Object
+    Friend RecentAll As String = "RecentAll"
 
     Private Function RemoveFormToCollection(ParamArray ByVal args() As Object) As Object
         Return Nothing
@@ -396,7 +396,7 @@ Partial Public Class frmListNetPosition_TradeWise
         End Function
     End Class
 
-    Friend SelectText As Object
+    Friend SelectText As String = "SelectText"
 
     Private Function SendDataToExtractFinalData(ParamArray ByVal args() As Object) As Object
         Return Nothing
@@ -406,9 +406,9 @@ Partial Public Class frmListNetPosition_TradeWise
         Return Nothing
     End Function
 
-    Friend SeriesAll As Object
+    Friend SeriesAll As String = "SeriesAll"
 
-    Friend SetAlwaysOnTop As Object
+    Friend SetAlwaysOnTop As Boolean
 
     Private Function SetColumns(ParamArray ByVal args() As Object) As Object
         Return Nothing
@@ -464,9 +464,18 @@ Partial Public Class frmListNetPosition_TradeWise
         Return Nothing
     End Function
 
-    Friend clsOrderWindowConstants As Object
+    Friend NotInheritable Class clsOrderWindowConstants
+        Public Const EXCHCODE As String = "EXCHCODE"
+        Public Const PARAMQTY As String = "PARAMQTY"
+        Public Const PARAMSEGMENT_ID As String = "PARAMSEGMENT_ID"
+        Public Const PARAMSERIES As String = "PARAMSERIES"
+        Public Const TOKEN_NO As String = "TOKEN_NO"
+        Public Const m_strClientCode As String = "m_strClientCode"
+    End Class
 
-    Friend eMemory As Object
+    Friend NotInheritable Class eMemory
+        Public Const RealTime As String = "RealTime"
+    End Class
 
     Friend gblnAssignedBranchesOption As String = ""
 
@@ -496,7 +505,11 @@ Partial Public Class frmListNetPosition_TradeWise
     Private Sub lvwStocks_ItemsChanged(ByVal sender As Object, ByVal e As EventArgs)
     End Sub
 
-    Friend m_obgMessagingFramework As Object
+    Friend NotInheritable Class m_obgMessagingFramework
+        Public Shared Function SetLastTime(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
 
     ''' <summary>The form's search control, under the name this code uses.</summary>
     Private ReadOnly Property m_objSDK As SearchControl.SearchControl
@@ -529,7 +542,60 @@ Partial Public Class frmListNetPosition_TradeWise
         End Function
     End Class
 
-    Friend modVariables As Object
+    ''' <summary>
+    ''' The session state the window reads under this name: the main window, the logged-in user
+    ''' and the transaction database are the program's own; the rest are this window's modes.
+    ''' </summary>
+    Friend NotInheritable Class modVariables
+        Public Shared ReadOnly Property MainForm As frmMDI
+            Get
+                Return Global.큕.Globals.MainForm
+            End Get
+        End Property
+        Public Shared ReadOnly Property LoggedUser As Object
+            Get
+                Return Global.큕.Globals.gobjLoginDetails
+            End Get
+        End Property
+        Public Shared Property cnnTransaction As SqlClient.SqlConnection
+            Get
+                Return Global.큕.Globals.gconTransaction
+            End Get
+            Set(ByVal value As SqlClient.SqlConnection)
+                Global.큕.Globals.gconTransaction = value
+            End Set
+        End Property
+        Public Shared ActiveScreen As String = ""
+        Public Shared ClearAccountOnActivate As Boolean
+        Public Shared ClientMode As Boolean
+        Public Shared FilterTimeOut As Integer
+        Public Shared FormHasFocus As Boolean
+        Public Shared IsBackOffice As Boolean
+        Public Shared MdiMode As Boolean = True
+        Public Shared MultiLegMode As Boolean
+        Public Shared OpenForms As New List(Of Form)
+        Public Shared TabbedMode As Boolean
+        Public Shared bShowSOD As Boolean
+        Public Shared showOrderErrorMessage As String = "showOrderErrorMessage"
+        Public Shared Function ActivateMainWindow(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Shared Function RequestListNetPosition(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Shared Function SetWindowFocus(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Shared Function ShowErrorMessage(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Shared Function SwitchWindow(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Shared Function ToggleSelectionPanel(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
 
     Friend mstrNetPositiondbconn As SqlClient.SqlConnection
 
@@ -556,7 +622,7 @@ Partial Public Class frmListNetPosition_TradeWise
         Public Shared tabContol As Object
     End Class
 
-    Friend tokenUnderlyingSeperator As Object
+    Friend tokenUnderlyingSeperator As String = "tokenUnderlyingSeperator"
 
     Friend WithEvents tslblNetMTMPL As New System.Windows.Forms.ToolStripStatusLabel
 

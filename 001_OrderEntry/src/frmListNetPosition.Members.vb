@@ -281,9 +281,9 @@ Partial Public Class frmListNetPosition
         Public Const CORP_ACT_SEQ_NO As String = "CORP_ACT_SEQ_NO"
         Public Const DDMMYYYY As String = "DDMMYYYY"
         Public Const DISCLOSED_QTY As String = "DISCLOSED_QTY"
-        Public Const DOL As String = "DOL"
+        Public Const DOL As String = "$"
         Public Const DUE_EXPIRY As String = "DUE_EXPIRY"
-        Public Const EMPTY_STRING As String = "EMPTY_STRING"
+        Public Const EMPTY_STRING As String = ""
         Public Const EXDET As String = "EXDET"
         Public Const EXDET1 As String = "EXDET1"
         Public Const EXPIRY_DATE As String = "EXPIRY_DATE"
@@ -326,8 +326,8 @@ Partial Public Class frmListNetPosition
         Public Const ORIGINAL_BUY_QTY As String = "ORIGINAL_BUY_QTY"
         Public Const ORIGINAL_QTY As String = "ORIGINAL_QTY"
         Public Const ORIGINAL_VALUE As String = "ORIGINAL_VALUE"
-        Public Const PERIOD As String = "PERIOD"
-        Public Const PIPE As String = "PIPE"
+        Public Const PERIOD As String = "."
+        Public Const PIPE As String = "|"
         Public Const ROW_HEADER_END As String = "ROW_HEADER_END"
         Public Const ROW_HEADER_START As String = "ROW_HEADER_START"
         Public Const ROW_STATUS As String = "ROW_STATUS"
@@ -340,7 +340,7 @@ Partial Public Class frmListNetPosition
         Public Const STRIKE_PRICE As String = "STRIKE_PRICE"
         Public Const SYMBOL As String = "SYMBOL"
         Public Shared So50 As Object
-        Public Const TILD As String = "TILD"
+        Public Const TILD As String = "~"
         Public Const TOKEN_NO As String = "TOKEN_NO"
         Public Const TRENDET As String = "TRENDET"
         Public Const TRENDET_VAL As String = "TRENDET_VAL"
@@ -350,7 +350,7 @@ Partial Public Class frmListNetPosition
         Public Const USR_DEFINED_STRATEGY_ID As String = "USR_DEFINED_STRATEGY_ID"
         Public Const WEEKLY_EXPIRY As String = "WEEKLY_EXPIRY"
         Public Const YOO_REF_NO As String = "YOO_REF_NO"
-        Public Const ZERO As String = "ZERO"
+        Public Const ZERO As String = "0"
     End Class
 
     Friend NotInheritable Class FileAndFolderAndDomain
@@ -540,9 +540,10 @@ Partial Public Class frmListNetPosition
 
     Friend Const NOT_APPLICABLE_NUMBER As String = "NOT_APPLICABLE_NUMBER"
 
-    Friend Const NOT_APPLICABLE_STRING As String = "NOT_APPLICABLE_STRING"
+    ''' <summary>The search control's text for a field that does not apply.</summary>
+    Friend Const NOT_APPLICABLE_STRING As String = "NA"
 
-    Friend Const NOT_APPLICABLE_STRING_UPPER As String = "NOT_APPLICABLE_STRING_UPPER"
+    Friend Const NOT_APPLICABLE_STRING_UPPER As String = "NA"
 
     Friend Const OPEN_ORDERMODE_AOO As String = "OPEN_ORDERMODE_AOO"
 
@@ -561,7 +562,7 @@ Partial Public Class frmListNetPosition
         Public Shared Function QueryStringsFromResourceManager(ParamArray ByVal args() As Object) As Object
             Return Nothing
         End Function
-        Public Const STRING_EMPTY As String = "STRING_EMPTY"
+        Public Const STRING_EMPTY As String = ""
     End Class
 
     Friend NotInheritable Class QueueTables

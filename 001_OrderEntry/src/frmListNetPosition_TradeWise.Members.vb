@@ -144,7 +144,7 @@ Partial Public Class frmListNetPosition_TradeWise
         Public Shared UserId As Object
     End Class
 
-    Friend Const DEFAULT_ZERO As String = "DEFAULT_ZERO"
+    Friend Const DEFAULT_ZERO As String = "0"
 
     Friend Const ENTITLEMENT_MARKET_LEVEL As String = "ENTITLEMENT_MARKET_LEVEL"
 
@@ -331,7 +331,8 @@ Partial Public Class frmListNetPosition_TradeWise
 
     Friend NotAuthorizedMessage As String = "NotAuthorizedMessage"
 
-    Friend NotAvailable As String = "NotAvailable"
+    ''' <summary>The search control's text for a field that does not apply.</summary>
+    Friend NotAvailable As String = "NA"
 
     Friend Const OPTION_TYPE_BLANK As String = "OPTION_TYPE_BLANK"
 

@@ -586,7 +586,7 @@ Partial Public Class frmListNetPosition
             CurrentIndex = GetCombobox.SelectedIndex
             Dim objResponseHandler As HTTPHelper.ResponseReturnedForOrder = AddressOf RefreshForm
             DisableForm(False)
-            EstablishConnection(REQUEST_SPECIFIC, parameters, paramValues, False, objResponseHandler, True, userID)
+            GetDataFromServer(REQUEST_SPECIFIC, parameters, paramValues, False, objResponseHandler, True, userID)
             Return True
         Catch exp As Exception
             ShowMessage(Me, exp.Message, strApplicationName, Text, MessageBoxIcon.Exclamation)
@@ -602,7 +602,7 @@ Partial Public Class frmListNetPosition
     Private Function GetResponse(ByVal userID As String) As String
         Dim Response As String = NOT_APPLICABLE_STRING
         Try
-            Response = EstablishConnection(REQUEST_SPECIFIC, parameters, paramValues, False, Nothing, True, userID)
+            Response = GetDataFromServer(REQUEST_SPECIFIC, parameters, paramValues, False, Nothing, True, userID)
             Try
                 If isServerSDBSPersisted Then
                     Dim record As RecordSplitter.RecordHelper = New RecordSplitter.RecordHelper(Response)

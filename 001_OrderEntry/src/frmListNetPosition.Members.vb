@@ -234,13 +234,13 @@ Partial Public Class frmListNetPosition
 
     Friend Const ERROR_IN_CONCURRENT_ARRAY As String = "ERROR_IN_CONCURRENT_ARRAY"
 
-    Private Function EnableControls(ParamArray ByVal args() As Object) As Object
-        Return Nothing
-    End Function
+    ''' <summary>Enables or disables the window's controls while a request is under way.</summary>
+    Private Sub EnableControls(ByVal pblnEnable As Boolean)
+        For Each objControl As Control In Me.Controls
+            objControl.Enabled = pblnEnable
+        Next
+    End Sub
 
-    Private Function EstablishConnection(ParamArray ByVal args() As Object) As Object
-        Return Nothing
-    End Function
 
     Friend NotInheritable Class ExceptionConstants
         Public Const ENCFARRAYPOS As String = "ENCFARRAYPOS"
@@ -388,8 +388,9 @@ Partial Public Class frmListNetPosition
         Return spActivateColorConfig
     End Function
 
-    Private Function GetCustomResourceString(ParamArray ByVal args() As Object) As Object
-        Return Nothing
+    ''' <summary>The window's text of a name; each is a placeholder made from its name.</summary>
+    Private Function GetCustomResourceString(ByVal pstrName As String) As String
+        Return pstrName
     End Function
 
     ''' <summary>The form's list, under the name this code calls.</summary>
@@ -483,20 +484,20 @@ Partial Public Class frmListNetPosition
     End Class
 
     Friend NotInheritable Class MsgType_Active
-        Public Shared ColumnNameNetQty As Object
-        Public Shared Intraday As Object
-        Public Shared PositionListEmpty As Object
-        Public Shared PositionListEmptyForPartialExit As Object
-        Public Shared PositionListModifyOrderConfirmation As Object
-        Public Shared PositionListSquareOffConfirmation As Object
-        Public Shared ProductTypeColumnName As Object
-        Public Shared SelectOnlyOnePositionPartialExit As Object
-        Public Shared SelectPositionModify As Object
-        Public Shared SquareOffOrder As Object
-        Public Shared TradingSymbolHeader As Object
-        Public Shared msgPositionModifyEmptyList As Object
-        Public Shared msgPositionModifyOrder As Object
-        Public Shared requestKey As Object
+        Public Const ColumnNameNetQty As String = "ColumnNameNetQty"
+        Public Const Intraday As String = "Intraday"
+        Public Const PositionListEmpty As String = "PositionListEmpty"
+        Public Const PositionListEmptyForPartialExit As String = "PositionListEmptyForPartialExit"
+        Public Const PositionListModifyOrderConfirmation As String = "PositionListModifyOrderConfirmation"
+        Public Const PositionListSquareOffConfirmation As String = "PositionListSquareOffConfirmation"
+        Public Const ProductTypeColumnName As String = "ProductTypeColumnName"
+        Public Const SelectOnlyOnePositionPartialExit As String = "SelectOnlyOnePositionPartialExit"
+        Public Const SelectPositionModify As String = "SelectPositionModify"
+        Public Const SquareOffOrder As String = "SquareOffOrder"
+        Public Const TradingSymbolHeader As String = "TradingSymbolHeader"
+        Public Const msgPositionModifyEmptyList As String = "msgPositionModifyEmptyList"
+        Public Const msgPositionModifyOrder As String = "msgPositionModifyOrder"
+        Public Const requestKey As String = "requestKey"
     End Class
 
     Friend NotInheritable Class MyLoginConfiguration
@@ -585,9 +586,10 @@ Partial Public Class frmListNetPosition
         ListNetPositions(False, True, True, "", "", "", Nothing, "")
     End Sub
 
-    Private Function RefreshNetPositions(ParamArray ByVal args() As Object) As Object
-        Return Nothing
-    End Function
+    ''' <summary>Lists the positions again with the filter the controls hold.</summary>
+    Private Sub RefreshNetPositions()
+        ListNetPositions(False, True, True, "", "", "", Nothing, "")
+    End Sub
 
     Friend NotInheritable Class Renmerioglobal
         Public Shared ProcessAutoLogout As Boolean
@@ -870,11 +872,13 @@ Partial Public Class frmListNetPosition
         Public Shared Function DisplayMessage(ParamArray ByVal args() As Object) As Object
             Return Nothing
         End Function
-        Public Shared Function QuerySendRequest(ParamArray ByVal args() As Object) As Object
-            Return Nothing
+        ''' <summary>Sends a request to the application server and returns its reply.</summary>
+        Public Shared Function QuerySendRequest(ByVal pstrServlet As String, ByVal pstrParameters() As String, ByVal pstrValues() As String, ByVal pblnSecure As Boolean, ByVal pobjDelegate As [Delegate], ByVal pblnIsOrderBook As Boolean, ByVal pstrOrderNumber As String) As String
+            Return modMDI.GetDataFromServer(pstrServlet, pstrParameters, pstrValues, pblnSecure, pobjDelegate, pblnIsOrderBook, pstrOrderNumber)
         End Function
-        Public Shared Function SendOrderRequest(ParamArray ByVal args() As Object) As Object
-            Return Nothing
+        ''' <summary>Sends an order request to the application server and returns its reply.</summary>
+        Public Shared Function SendOrderRequest(ByVal pstrServlet As String, ByVal pstrParameters() As String, ByVal pstrValues() As String, ByVal pblnSecure As Boolean, ByVal pobjDelegate As [Delegate], ByVal pblnIsOrderBook As Boolean, ByVal pstrOrderNumber As String) As String
+            Return modMDI.GetDataFromServer(pstrServlet, pstrParameters, pstrValues, pblnSecure, pobjDelegate, pblnIsOrderBook, pstrOrderNumber)
         End Function
         Public Shared Function ActivateWindow(ParamArray ByVal args() As Object) As Object
             Return Nothing

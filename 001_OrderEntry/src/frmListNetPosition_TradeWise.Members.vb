@@ -148,9 +148,12 @@ Partial Public Class frmListNetPosition_TradeWise
 
     Friend Const ENTITLEMENT_MARKET_LEVEL As String = "ENTITLEMENT_MARKET_LEVEL"
 
-    Private Function EnableControls(ParamArray ByVal args() As Object) As Object
-        Return Nothing
-    End Function
+    ''' <summary>Enables or disables the window's controls while a request is under way.</summary>
+    Private Sub EnableControls(ByVal pblnEnable As Boolean)
+        For Each objControl As Control In Me.Controls
+            objControl.Enabled = pblnEnable
+        Next
+    End Sub
 
     Private Function ExtractFinalLastTradeDamageData(ParamArray ByVal args() As Object) As Object
         Return Nothing
@@ -581,8 +584,9 @@ Partial Public Class frmListNetPosition_TradeWise
         Public Shared Function ActivateMainWindow(ParamArray ByVal args() As Object) As Object
             Return Nothing
         End Function
-        Public Shared Function RequestListNetPosition(ParamArray ByVal args() As Object) As Object
-            Return Nothing
+        ''' <summary>Sends the positions request to the application server and returns its reply.</summary>
+        Public Shared Function RequestListNetPosition(ByVal pstrServlet As String, ByVal pstrParameters() As String, ByVal pstrValues() As String, ByVal pblnSecure As Boolean, ByVal pobjDelegate As [Delegate], ByVal pblnIsOrderBook As Boolean, ByVal pstrOrderNumber As String) As String
+            Return modMDI.GetDataFromServer(pstrServlet, pstrParameters, pstrValues, pblnSecure, pobjDelegate, pblnIsOrderBook, pstrOrderNumber)
         End Function
         Public Shared Function SetWindowFocus(ParamArray ByVal args() As Object) As Object
             Return Nothing

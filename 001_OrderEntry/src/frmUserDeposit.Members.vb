@@ -25,7 +25,7 @@ Partial Public Class frmUserDeposit
 
     Friend Shared Language As Object
 
-    Friend Shared Sub onResponseReturned(ByVal sender As Object, ByVal e As EventArgs)
+    Friend Shared Sub onResponseReturned(ByVal pstrResponse As String)
     End Sub
 
     Friend Shared Sub PopulateDisplay(ByVal ParamArray args() As Object)
@@ -36,7 +36,82 @@ Partial Public Class frmUserDeposit
 
     Friend Shared TxtBackOfficeClientId As Object
 
-    Friend Shared UiText As Object
+    ''' <summary>The texts and names of the screen's controls (placeholders made from each name).</summary>
+    Friend NotInheritable Class UiText
+        Friend NotInheritable Class Values
+            Public Const FontName As String = GUI.Constants.MY_FONT
+            Public Const AcceptName As String = "AcceptName"
+            Public Const AcceptText As String = "AcceptText"
+            Public Const BackOfficeLabelName As String = "BackOfficeLabelName"
+            Public Const BackOfficeLabelText As String = "BackOfficeLabelText"
+            Public Const BackOfficeName As String = "BackOfficeName"
+            Public Const BottomCol10Name As String = "BottomCol10Name"
+            Public Const BottomCol11Name As String = "BottomCol11Name"
+            Public Const BottomCol1Name As String = "BottomCol1Name"
+            Public Const BottomCol2Name As String = "BottomCol2Name"
+            Public Const BottomCol3Name As String = "BottomCol3Name"
+            Public Const BottomCol4Name As String = "BottomCol4Name"
+            Public Const BottomCol5Name As String = "BottomCol5Name"
+            Public Const BottomCol6Name As String = "BottomCol6Name"
+            Public Const BottomCol7Name As String = "BottomCol7Name"
+            Public Const BottomCol8Name As String = "BottomCol8Name"
+            Public Const BottomCol8Text As String = "BottomCol8Text"
+            Public Const BottomCol9Name As String = "BottomCol9Name"
+            Public Const BottomExtra1Name As String = "BottomExtra1Name"
+            Public Const BottomExtra1Text As String = "BottomExtra1Text"
+            Public Const BottomExtra2Name As String = "BottomExtra2Name"
+            Public Const BottomExtra2Text As String = "BottomExtra2Text"
+            Public Const BottomExtra3Name As String = "BottomExtra3Name"
+            Public Const BottomExtra3Text As String = "BottomExtra3Text"
+            Public Const BottomValue1Name As String = "BottomValue1Name"
+            Public Const BottomValue2Name As String = "BottomValue2Name"
+            Public Const CancelName As String = "CancelName"
+            Public Const CancelText As String = "CancelText"
+            Public Const CaptionName As String = "CaptionName"
+            Public Const CaptionText As String = "CaptionText"
+            Public Const Col10Text As String = "Col10Text"
+            Public Const Col11Text As String = "Col11Text"
+            Public Const Col1Text As String = "Col1Text"
+            Public Const Col2Text As String = "Col2Text"
+            Public Const Col3Text As String = "Col3Text"
+            Public Const Col4Text As String = "Col4Text"
+            Public Const Col5Text As String = "Col5Text"
+            Public Const Col6Text As String = "Col6Text"
+            Public Const Col7Text As String = "Col7Text"
+            Public Const Col9Text As String = "Col9Text"
+            Public Const FirstComboName As String = "FirstComboName"
+            Public Const FirstLabelName As String = "FirstLabelName"
+            Public Const FirstLabelText As String = "FirstLabelText"
+            Public Const FormName As String = "FormName"
+            Public Const FormText As String = "FormText"
+            Public Const HiddenListName As String = "HiddenListName"
+            Public Const HiddenTextName As String = "HiddenTextName"
+            Public Const SecondComboName As String = "SecondComboName"
+            Public Const SecondLabelName As String = "SecondLabelName"
+            Public Const SecondLabelText As String = "SecondLabelText"
+            Public Const SectionName As String = "SectionName"
+            Public Const SectionText As String = "SectionText"
+            Public Const TopCol10Name As String = "TopCol10Name"
+            Public Const TopCol11Name As String = "TopCol11Name"
+            Public Const TopCol1Name As String = "TopCol1Name"
+            Public Const TopCol2Name As String = "TopCol2Name"
+            Public Const TopCol3Name As String = "TopCol3Name"
+            Public Const TopCol4Name As String = "TopCol4Name"
+            Public Const TopCol5Name As String = "TopCol5Name"
+            Public Const TopCol6Name As String = "TopCol6Name"
+            Public Const TopCol7Name As String = "TopCol7Name"
+            Public Const TopCol8Name As String = "TopCol8Name"
+            Public Const TopCol8Text As String = "TopCol8Text"
+            Public Const TopCol9Name As String = "TopCol9Name"
+            Public Const TopExtra1Name As String = "TopExtra1Name"
+            Public Const TopExtra1Text As String = "TopExtra1Text"
+            Public Const TopExtra2Name As String = "TopExtra2Name"
+            Public Const TopExtra3Name As String = "TopExtra3Name"
+            Public Const TopExtraText As String = "TopExtraText"
+            Public Const TopValue1Name As String = "TopValue1Name"
+            Public Const TopValue2Name As String = "TopValue2Name"
+        End Class
+    End Class
 
     Friend Shared Sub UpdateButtonState(ByVal ParamArray args() As Object)
     End Sub

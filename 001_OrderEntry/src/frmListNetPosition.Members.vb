@@ -89,10 +89,6 @@ Partial Public Class frmListNetPosition
         Return FilterDataRow(pstrUniqueKey)
     End Function
 
-    Private Function ShowMessage(ByVal pobjOwner As IWin32Window, ByVal pstrText As String, ByVal pstrTitle As String, ByVal pstrHeading As String, ByVal pobjIcon As MessageBoxIcon) As DialogResult
-        Return ShowMessages.ShowMessage(pobjOwner, pstrText, pstrTitle, pstrHeading, pobjIcon)
-    End Function
-
     <System.Runtime.InteropServices.DllImport("user32.dll", EntryPoint:="SendMessageW", CharSet:=System.Runtime.InteropServices.CharSet.Unicode)>
     Private Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal msg As UInt32, ByVal wParam As Int32, ByRef lParam As frmListNetPosition_TradeWise.LV_COLUMN) As Int32
     End Function

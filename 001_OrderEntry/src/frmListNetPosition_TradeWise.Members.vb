@@ -42,10 +42,6 @@ Partial Public Class frmListNetPosition_TradeWise
         ApplyTickToRow(pstrPrice, pintRowIndex, "1", CStr(pintMarketType), pstrTokenKey, pdblLots, pblnIsNew)
     End Sub
 
-    Private Function ShowMessage(ByVal pobjOwner As IWin32Window, ByVal pstrText As String, ByVal pstrTitle As String, ByVal pstrHeading As String, ByVal pobjIcon As MessageBoxIcon) As DialogResult
-        Return ShowMessages.ShowMessage(pobjOwner, pstrText, pstrTitle, pstrHeading, pobjIcon)
-    End Function
-
     Private Delegate Sub bg(ByVal pRecordResult As String, ByVal selectedTab As String)
     Private Delegate Sub DelegateExecuteBSOMW()
     Private Delegate Sub UpdateMTMPLegOnControlDelegate(ByVal ldblNetMTMPL As Double)

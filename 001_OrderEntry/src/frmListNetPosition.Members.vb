@@ -8,6 +8,8 @@ Partial Public Class frmListNetPosition
     ''' <summary>Builds the window and joins its handlers to the window's events.</summary>
     Public Sub New()
         InitializeComponent()
+        m_htSelectedContracts = New Hashtable
+        m_htSelectedContractsSquareOff = New Hashtable
         AddHandler Me.Closing, AddressOf frmListNetPosition_Closing
         AddHandler Me.KeyDown, AddressOf frmListNetPosition_KeyDown
         AddHandler Me.Activated, AddressOf frmListNetPosition_Activated
@@ -353,7 +355,10 @@ Partial Public Class frmListNetPosition
         Public Const ENCF_FILE_NOT_FOUND As String = "ENCF_FILE_NOT_FOUND"
     End Class
 
-    Friend FnClFNb As Object
+    ''' <summary>A text of the string table; a fixed placeholder made from its name.</summary>
+    Private Function FnClFNb() As String
+        Return "FnClFNb"
+    End Function
 
     Friend NotInheritable Class GUIMsgStr
         Public Const NO4SCRNCFG As String = "NO4SCRNCFG"
@@ -886,16 +891,33 @@ Partial Public Class frmListNetPosition
 
     Friend g_strApplicationPath As String
 
+    ''' <summary>The session under this name: the user and the orders, trades and positions databases are the program's own.</summary>
     Friend NotInheritable Class globalsub
         Public Shared IsConsolHeaderDisplay As Boolean
         Public Shared IsFullHeaderDisplay As Boolean
         Public Shared NSEFOIsEntitled As Boolean
         Public Shared mblnIsLogClkSeg As Boolean
-        Public Shared mobjPendingOrderSQLite As SqlClient.SqlConnection
+        Public Shared ReadOnly Property mobjPendingOrderSQLite As SqlClient.SqlConnection
+            Get
+                Return Global.큕.Globals.gconOrders
+            End Get
+        End Property
         Public Shared mobjTempTradeQueueSQLite As Object
-        Public Shared mobjTempTradeSQLite As SqlClient.SqlConnection
-        Public Shared netPositionsDb As SqlClient.SqlConnection
-        Public Shared objUserPreference As Object
+        Public Shared ReadOnly Property mobjTempTradeSQLite As SqlClient.SqlConnection
+            Get
+                Return Global.큕.Globals.gconTrades
+            End Get
+        End Property
+        Public Shared ReadOnly Property netPositionsDb As SqlClient.SqlConnection
+            Get
+                Return Global.큕.Globals.gconPositions
+            End Get
+        End Property
+        Public Shared ReadOnly Property objUserPreference As Utilities.UtilitiesHelper.UtilityLoginDetails
+            Get
+                Return Global.큕.Globals.gobjLoginDetails
+            End Get
+        End Property
         Public Shared Function CheckWhetherRespinserequired(ParamArray ByVal args() As Object) As Boolean
             Return False
         End Function

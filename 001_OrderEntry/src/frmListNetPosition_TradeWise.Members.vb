@@ -520,7 +520,11 @@ Partial Public Class frmListNetPosition_TradeWise
 
     Friend NotInheritable Class modGlobal
         Public Shared blnIsNetPositionTradeWiseOpen As Boolean
-        Public Shared ZALROROConnection As SqlClient.SqlConnection
+        Public Shared ReadOnly Property ZALROROConnection As SqlClient.SqlConnection
+            Get
+                Return Global.큕.Globals.gconZALRORO
+            End Get
+        End Property
         Public Shared ReadOnly Property LoginDetails As Utilities.UtilitiesHelper.UtilityLoginDetails
             Get
                 Return Global.큕.Globals.gobjLoginDetails
@@ -598,11 +602,23 @@ Partial Public Class frmListNetPosition_TradeWise
         End Function
     End Class
 
-    Friend mstrNetPositiondbconn As SqlClient.SqlConnection
+    Private ReadOnly Property mstrNetPositiondbconn As SqlClient.SqlConnection
+        Get
+            Return Global.큕.Globals.gconPositions
+        End Get
+    End Property
 
-    Friend mstrScreenDB As SqlClient.SqlConnection
+    Private ReadOnly Property mstrScreenDB As SqlClient.SqlConnection
+        Get
+            Return Global.큕.Globals.gconPositions
+        End Get
+    End Property
 
-    Friend mstrZALRORO As SqlClient.SqlConnection
+    Private ReadOnly Property mstrZALRORO As SqlClient.SqlConnection
+        Get
+            Return Global.큕.Globals.gconZALRORO
+        End Get
+    End Property
 
     ''' <summary>The form's list, under the name this code uses.</summary>
     Private ReadOnly Property olvNetPosition As InheritedList.InheritedVirtualListfast

@@ -733,10 +733,6 @@ Partial Public Class frmListNetPosition
         Return Nothing
     End Function
 
-    Friend NotInheritable Class UserInfo
-        Public Shared UserId As Object
-    End Class
-
     Friend Const UserMessage As String = "UserMessage"
 
     Friend NotInheritable Class UserPrefValue
@@ -1071,8 +1067,6 @@ Partial Public Class frmListNetPosition
     Friend scriptConn As Object
 
     Friend star As String = "star"
-
-    Friend strApplicationName As String
 
     Friend strInsertIntoOrderBookMDS As String
 

@@ -177,8 +177,6 @@ Partial Public Class frmListNetPosition_TradeWise
 
     Friend Const FORMNAME_THREADNAME As String = "FORMNAME_THREADNAME"
 
-    Friend Const FS As String = "FS"
-
     ''' <summary>The form's list, under the name this code uses.</summary>
     Private ReadOnly Property FastUltraWebListView As InheritedList.InheritedVirtualListfast
         Get

@@ -420,10 +420,10 @@ Partial Public Class frmListNetPosition
     End Sub
 
     Friend NotInheritable Class GlobalConstants
-        Public Shared EmptyString As Object
+        Public Const EmptyString As String = ""
         Public Const FontName As String = "Microsoft Sans Serif"
-        Public Shared FormNameNetPosition As Object
-        Public Shared FormNetPositionName As Object
+        Public Const FormNameNetPosition As String = "frmListNetPosition"
+        Public Const FormNetPositionName As String = "Net Position"
     End Class
 
     Friend NotInheritable Class GlobalVariables

@@ -154,9 +154,10 @@ Partial Public Class frmListNetPosition
         Public Const POSITIONCNFGFILE_PATH As String = "POSITIONCNFGFILE_PATH"
     End Class
 
-    Private Function CalculateStats(ParamArray ByVal args() As Object) As Object
-        Return Nothing
-    End Function
+    ''' <summary>The totals of the listed positions.</summary>
+    Private Sub CalculateStats()
+        CalculateTotals()
+    End Sub
 
     Private Function CalculateTotalLTQ(ParamArray ByVal args() As Object) As Object
         Return Nothing

@@ -94,8 +94,10 @@ Partial Public Class frmListNetPosition_TradeWise
 
     Friend Const CASH_MARGIN_ONE_FILE As String = "CASH_MARGIN_ONE_FILE"
 
-    Private Function CDouble(ParamArray ByVal args() As Object) As Object
-        Return Nothing
+    ''' <summary>The number a text holds; 0 for a text that holds none.</summary>
+    Private Function CDouble(ByVal pobjValue As Object) As Double
+        If IsNumeric(pobjValue) Then Return CDbl(pobjValue)
+        Return 0
     End Function
 
     Friend NotInheritable Class COMMON_CONSTANTS
@@ -193,12 +195,12 @@ Partial Public Class frmListNetPosition_TradeWise
         pobjDatabaseConn = mstrNetPositiondbconn
     End Sub
 
-    Private Function GetExchangeId(ParamArray ByVal args() As Object) As Object
-        Return Nothing
+    Private Function GetExchangeId(ByVal pstrExchange As String) As String
+        Return gobjUtilityEMS.GetExchangeId(pstrExchange)
     End Function
 
-    Private Function GetExchangeString(ParamArray ByVal args() As Object) As Object
-        Return Nothing
+    Private Function GetExchangeString(ByVal pstrExchangeId As String) As String
+        Return gobjUtilityEMS.GetExchangeString(pstrExchangeId)
     End Function
 
     ''' <summary>The form's list, under the name this code calls.</summary>
@@ -211,20 +213,20 @@ Partial Public Class frmListNetPosition_TradeWise
         Return lstNetPosition
     End Function
 
-    Private Function GetMarketIDBasedOnSegmentNInstrumentName(ParamArray ByVal args() As Object) As Object
-        Return Nothing
+    Private Function GetMarketIDBasedOnSegmentNInstrumentName(ByVal pstrSegmentId As String, ByVal pstrInstrumentName As String) As Integer
+        Return gobjUtilityEMS.GetMarketIDBasedOnSegmentNInstrumentName(pstrSegmentId, pstrInstrumentName)
     End Function
 
-    Private Function GetMarketString(ParamArray ByVal args() As Object) As Object
-        Return Nothing
+    Private Function GetMarketString(ByVal pstrMarketId As String) As String
+        Return gobjUtilityEMS.GetMarketString(pstrMarketId)
     End Function
 
     Private Function GetMemoryData(ParamArray ByVal args() As Object) As Object
         Return Nothing
     End Function
 
-    Private Function GetSegmentId(ParamArray ByVal args() As Object) As Object
-        Return Nothing
+    Private Function GetSegmentId(ByVal pstrSegment As String) As String
+        Return gobjUtilityEMS.GetSegmentId(pstrSegment)
     End Function
 
     Friend Const IFO_MI_ID As String = "IFO_MI_ID"
@@ -632,7 +634,11 @@ Partial Public Class frmListNetPosition_TradeWise
         Public Shared IsUpdateUI As Boolean
         Public Shared LoginDetails As Object
         Public Shared ScriptManager As Object
-        Public Shared UtilityEMS As Object
+        Public Shared ReadOnly Property UtilityEMS As Object
+            Get
+                Return modMDI.gobjUtilityEMS
+            End Get
+        End Property
         Public Shared formCollection As Object
         Public Shared tabContol As Object
     End Class

@@ -52,6 +52,14 @@ Partial Public Class frmListNetPosition_TradeWise
     Friend Const VIEW_VVSCRIPTWISENETPOSITION As String = "VIEW_VVSCRIPTWISENETPOSITION"
     Friend WithEvents cmbSearchByType As New GUI.cmpCombobox
 
+    ''' <summary>
+    ''' The string table a.fn as this window's files read it (fn.X), ahead of the ZALRORO
+    ''' namespace's table of the same name that their import of ZALRORO also reaches.
+    ''' </summary>
+    Private NotInheritable Class fn
+        Inherits a.fn
+    End Class
+
     ''' <summary>Lists the positions of the key user^exchange^token.</summary>
     Private Sub ProcessListNetPositionsData(ByVal pstrKey As String)
         Dim strParts() As String = (pstrKey & "^^").Split("^"c)

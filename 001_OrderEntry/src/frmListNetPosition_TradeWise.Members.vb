@@ -325,13 +325,6 @@ Partial Public Class frmListNetPosition_TradeWise
 
     Friend Const MTM_TOKEN_DELIMITER As String = "MTM_TOKEN_DELIMITER"
 
-    ''' <summary>The main window.</summary>
-    Private ReadOnly Property MainForm As frmMDI
-        Get
-            Return Global.큕.Globals.MainForm
-        End Get
-    End Property
-
     Friend NetPosTempName As String = "NetPosTempName"
 
     Friend NetPositionScriptFilter As String = "NetPositionScriptFilter"

@@ -1044,8 +1044,13 @@ Partial Public Class frmListNetPosition
         End Get
     End Property
 
+    ''' <summary>The program's scrip master under this name.</summary>
     Friend NotInheritable Class objScriptMaster
-        Public Shared ScriptDetails As Object
+        Public Shared ReadOnly Property ScriptDetails As Utilities.UtilitiesHelper.UtilityScript
+            Get
+                Return Global.큕.Globals.gobjScriptMaster
+            End Get
+        End Property
     End Class
 
 

@@ -391,9 +391,10 @@ Partial Public Class frmListNetPosition_TradeWise
 
     Friend Const STR_SELECT_CHANGELIST As String = "STR_SELECT_CHANGELIST"
 
+    ''' <summary>The program's scrip master under this name.</summary>
     Friend NotInheritable Class ScriptMasterManager
-        Public Shared Function GetScript(ParamArray ByVal args() As Object) As Object
-            Return Nothing
+        Public Shared Function GetScript(ByVal pintExchangeId As Integer, ByVal plngToken As Long, ByVal pintMarketId As Integer) As Utilities.IScript
+            Return Global.큕.Globals.gobjScriptMaster.GetScript(pintExchangeId, plngToken, pintMarketId)
         End Function
     End Class
 
@@ -634,7 +635,11 @@ Partial Public Class frmListNetPosition_TradeWise
         Public Shared IsSaveSearchCriteria As Boolean
         Public Shared IsUpdateUI As Boolean
         Public Shared LoginDetails As Object
-        Public Shared ScriptManager As Object
+        Public Shared ReadOnly Property ScriptManager As Utilities.UtilitiesHelper.UtilityScript
+            Get
+                Return Global.큕.Globals.gobjScriptMaster
+            End Get
+        End Property
         Public Shared ReadOnly Property UtilityEMS As Object
             Get
                 Return modMDI.gobjUtilityEMS

@@ -1105,42 +1105,29 @@ Partial Public Class frmListNetPosition
         End Get
     End Property
 
-    Private Function 퀐(ParamArray ByVal args() As Object) As Object
-        Return Nothing
-    End Function
+    ''' <summary>The panels of the status strip, under the names the window's code reads them by.</summary>
+    Private ReadOnly Property 퀐 As New ToolStripStatusLabel
 
-    Private Function 퀭(ParamArray ByVal args() As Object) As Object
-        Return Nothing
-    End Function
+    Private ReadOnly Property 퀭 As New ToolStripStatusLabel
 
     ''' <summary>The form's list, under the name this code calls.</summary>
     Private Function 퀯() As InheritedList.InheritedVirtualListfast
         Return NetPositionList
     End Function
 
-    Private Function 퀲(ParamArray ByVal args() As Object) As Object
-        Return Nothing
-    End Function
+    Private ReadOnly Property 퀲 As New ToolStripStatusLabel
 
-    Private Function 퀵(ParamArray ByVal args() As Object) As Object
-        Return Nothing
-    End Function
+    Private ReadOnly Property 퀵 As New ToolStripStatusLabel
 
-    Private Function 큃(ParamArray ByVal args() As Object) As Object
-        Return Nothing
-    End Function
+    Private ReadOnly Property 큃 As New ToolStripStatusLabel
 
     Private Function 큕(ParamArray ByVal args() As Object) As Object
         Return Nothing
     End Function
 
-    Private Function 큲(ParamArray ByVal args() As Object) As Object
-        Return Nothing
-    End Function
+    Private ReadOnly Property 큲 As New ToolStripStatusLabel
 
-    Private Function 큺(ParamArray ByVal args() As Object) As Object
-        Return Nothing
-    End Function
+    Private ReadOnly Property 큺 As New ToolStripStatusLabel
 
 End Class
 

@@ -679,13 +679,10 @@ Partial Public Class frmListNetPosition_TradeWise
         End Get
     End Property
 
-    Private Function 쿼(ParamArray ByVal args() As Object) As Object
-        Return Nothing
-    End Function
+    ''' <summary>The panels of the status strip that the totals are written to, under the names the window's code reads them by.</summary>
+    Private ReadOnly Property 쿼 As New ToolStripStatusLabel
 
-    Private Function 퀏(ParamArray ByVal args() As Object) As Object
-        Return Nothing
-    End Function
+    Private ReadOnly Property 퀏 As New ToolStripStatusLabel
 
     Private Function 퀔(ParamArray ByVal args() As Object) As Object
         Return Nothing
@@ -698,37 +695,27 @@ Partial Public Class frmListNetPosition_TradeWise
 
     Friend 퀰 As Object
 
-    Private Function 퀵(ParamArray ByVal args() As Object) As Object
-        Return Nothing
-    End Function
+    Private ReadOnly Property 퀵 As New ToolStripStatusLabel
 
     Private Function 퀿(ParamArray ByVal args() As Object) As Object
         Return Nothing
     End Function
 
-    Private Function 큃(ParamArray ByVal args() As Object) As Object
-        Return Nothing
-    End Function
+    Private ReadOnly Property 큃 As New ToolStripStatusLabel
 
     Private Function 큕(ParamArray ByVal args() As Object) As Object
         Return Nothing
     End Function
 
-    Private Function 큞(ParamArray ByVal args() As Object) As Object
-        Return Nothing
-    End Function
+    Private ReadOnly Property 큞 As New ToolStripStatusLabel
 
-    Private Function 큣(ParamArray ByVal args() As Object) As Object
-        Return Nothing
-    End Function
+    Private ReadOnly Property 큣 As New ToolStripStatusLabel
 
     Private Function 클(ParamArray ByVal args() As Object) As Object
         Return Nothing
     End Function
 
-    Private Function 큵(ParamArray ByVal args() As Object) As Object
-        Return Nothing
-    End Function
+    Private ReadOnly Property 큵 As New ToolStripStatusLabel
 
     ''' <summary>The blank text and the column names of the selected rows' exchange and token.</summary>
     Friend NotInheritable Class CommonFunctions

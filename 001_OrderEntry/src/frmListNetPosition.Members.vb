@@ -5,7 +5,7 @@
 ''' </summary>
 Partial Public Class frmListNetPosition
 
-    ''' <summary>Builds the window and joins its handlers to the window's events.</summary>
+    ''' <summary>Builds the window, joins its handlers to the window's events and puts its panels on its status strip.</summary>
     Public Sub New()
         InitializeComponent()
         m_htSelectedContracts = New Hashtable
@@ -15,6 +15,7 @@ Partial Public Class frmListNetPosition
         AddHandler Me.Activated, AddressOf frmListNetPosition_Activated
         AddHandler Me.MdiChildActivate, AddressOf frmListNetPosition_MdiChildActivate
         AddHandler Me.MouseEnter, AddressOf frmListNetPosition_MouseEnter
+        AddStatusStripItems()
     End Sub
 
     ''' <summary>

@@ -5,7 +5,10 @@
 ''' </summary>
 Partial Public Class frmListNetPosition_TradeWise
 
-    ''' <summary>Builds the window and joins its handlers to the window's and its buttons' events.</summary>
+    ''' <summary>
+    ''' Builds the window, joins its handlers to the window's, its buttons' and its list's events
+    ''' and puts the totals' panels on its status strip.
+    ''' </summary>
     Public Sub New()
         InitializeComponent()
         AddHandler Me.Load, AddressOf frmListNetPosition_TradeWise_Load
@@ -16,6 +19,8 @@ Partial Public Class frmListNetPosition_TradeWise
         AddHandler Me.KeyDown, AddressOf frmListNetPosition_TradeWise_KeyDown
         AddHandler btnRefresh.Click, AddressOf btnRefresh_Click
         AddHandler btnClose.Click, AddressOf CloseList_Click
+        AddHandler lstNetPosition.ItemsChanged, AddressOf OnItemsChanged
+        AddStatusBarItems()
     End Sub
 
     ''' <summary>
@@ -711,9 +716,7 @@ Partial Public Class frmListNetPosition_TradeWise
 
     Private ReadOnly Property 큣 As New ToolStripStatusLabel
 
-    Private Function 클(ParamArray ByVal args() As Object) As Object
-        Return Nothing
-    End Function
+    Private ReadOnly Property 클 As New ToolStripStatusLabel
 
     Private ReadOnly Property 큵 As New ToolStripStatusLabel
 

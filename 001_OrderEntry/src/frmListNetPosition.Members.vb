@@ -126,11 +126,23 @@ Partial Public Class frmListNetPosition
         Return Nothing
     End Function
 
+    ''' <summary>
+    ''' The selections that the window's layout starts its list and search control with: no
+    ''' screen, exchange or market (-1, the controls' "nothing selected"), the first side.
+    ''' </summary>
     Friend NotInheritable Class BOLTTypes
-        Public Shared BuySell As Object
-        Public Shared ExchangeID As Object
-        Public Shared MarketID As Object
-        Public Shared ScreenID As Object
+        Friend Enum BuySell
+            BUY = 0
+        End Enum
+        Friend Enum ExchangeID
+            NONE = -1
+        End Enum
+        Friend Enum MarketID
+            NONE = -1
+        End Enum
+        Friend Enum ScreenID
+            NONE = -1
+        End Enum
     End Class
 
     Private Function BkUpdatedRow(ParamArray ByVal args() As Object) As Object

@@ -7,8 +7,10 @@ Imports Utilities.UtilitiesHelper
 ''' The rest of the order book that its partial files read: the controls, lists and windows they
 ''' name under other names than the ones the layout gives them, the program's session, user and
 ''' exchange tables under the names these files use, and the fields, texts and column names that
-''' no file declared.
+''' no file declared. Made by the designer's pattern: its constructor lays the window out
+''' (InitializeComponent), which nothing called.
 ''' </summary>
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Public Class frmListOrders
 
 #Region "Controls under the names the code uses"
@@ -107,6 +109,18 @@ Partial Public Class frmListOrders
             Return cmpaccntdetails
         End Get
     End Property
+    ''' <summary>The list, as the windows that filter the book give it the focus.</summary>
+    Friend ReadOnly Property FocusOnGrid As InheritedList.InheritedVirtualListfast
+        Get
+            Return vsvlistOrders
+        End Get
+    End Property
+    ''' <summary>The quick search bar, which the masters window hides when it holds the book.</summary>
+    Friend ReadOnly Property pnlFind As GUI.cmpPanel
+        Get
+            Return cmppnlquicksearch
+        End Get
+    End Property
     ''' <summary>The combined book check box of the window.</summary>
     Private ReadOnly Property chkCombinedBook As GUI.cmpCheckbox
         Get
@@ -130,6 +144,12 @@ Partial Public Class frmListOrders
         End Get
     End Property
     Private ReadOnly Property MainForm As frmMDI
+        Get
+            Return gfrmMDIMain
+        End Get
+    End Property
+    ''' <summary>The main window, whose idle timer a refresh of the book resets.</summary>
+    Private ReadOnly Property M_OBJLASTREFTIME As frmMDI
         Get
             Return gfrmMDIMain
         End Get
@@ -319,7 +339,7 @@ Partial Public Class frmListOrders
         Public Const GetDefaultSeriesString As String = ""
         ''' <summary>No exchange, market, segment or token chosen.</summary>
         Public Const GetDefaultToken As String = "0"
-        Public Const GetAllString As String = "ALL"
+        Public Const GetAllString As String = Constants.General.ALL
         Public Const GetDefaultStrikeString As String = "0"
         Public Const GetMinStrikeString As String = "-1"
         Public Const GetContractGroupString As String = ""
@@ -355,7 +375,7 @@ Partial Public Class frmListOrders
         Public Shared HashStocksDetailsInfo As New Hashtable
         Public Shared ReadOnly Property ApplicationTitle As String
             Get
-                Return Application.ProductName
+                Return GUI.Constants.MY_TITLE
             End Get
         End Property
         Public Shared ReadOnly Property HostForm As frmMDI
@@ -604,26 +624,29 @@ Partial Public Class frmListOrders
         End If
         PopulateOrdersList(pstrResult)
     End Sub
-    ''' <summary>The ids of the chosen orders (the checked ones where the list shows check boxes, else the selected ones), comma separated.</summary>
-    Private Function GetSelectedOEID(ByVal pblnChecked As Boolean) As String
-        Dim lintColumn As Integer = vsvlistOrders.GetColumnIndex(Constants.Orders.OE_ID)
-        Dim lobjIds As New List(Of String)
+    ''' <summary>A column's values in the chosen rows: the checked ones where asked and the list shows check boxes, else the selected ones.</summary>
+    Private Function GetChosenValues(ByVal pstrColumn As String, ByVal pblnChecked As Boolean) As List(Of String)
+        Dim lobjValues As New List(Of String)
+        Dim lintColumn As Integer = vsvlistOrders.GetColumnIndex(pstrColumn)
         Dim lobjItems As ArrayList = If(pblnChecked AndAlso vsvlistOrders.CheckBoxes, vsvlistOrders.CheckedItems, vsvlistOrders.SelectedItems)
-        If lintColumn < 0 OrElse lobjItems Is Nothing Then Return String.Empty
+        If lintColumn < 0 OrElse lobjItems Is Nothing Then Return lobjValues
         For Each lobjItem As ListViewItem In lobjItems
-            lobjIds.Add(lobjItem.SubItems(lintColumn).Text.Trim)
+            lobjValues.Add(lobjItem.SubItems(lintColumn).Text.Trim)
         Next
-        Return String.Join(CHR_COMMA, lobjIds)
+        Return lobjValues
+    End Function
+    ''' <summary>The ids of the chosen orders, comma separated.</summary>
+    Private Function GetSelectedOEID(ByVal pblnChecked As Boolean) As String
+        Return String.Join(CHR_COMMA, GetChosenValues(Constants.Orders.OE_ID, pblnChecked))
     End Function
     ''' <summary>The order ids a cancellation sends: all the orders of the book or the chosen ones.</summary>
     Private Function BuildDELMessage(ByVal pblnAll As Boolean) As String
         If pblnAll Then Return GetAllOEIDs()
         Return GetSelectedOEID(True)
     End Function
-    ''' <summary>The book type chosen in the filter.</summary>
-    Private Function GetView(ByVal pblnAll As Boolean) As String
-        If pblnAll OrElse cmbbooktype.SelectedIndex < 0 Then Return GeneralClass.GetDefaultToken
-        Return CStr(cmbbooktype.SelectedIndex)
+    ''' <summary>The id of the order a cancellation names: the chosen order's.</summary>
+    Private Function GetView(ByVal pblnChecked As Boolean) As String
+        Return GetSelectedOEID(pblnChecked)
     End Function
     ''' <summary>The same requests, sent through the order server.</summary>
     Private Sub AddToIncomingQueue(ByVal pstrServlet As String, ByVal pstrParameters() As String, ByVal pstrValues() As String, ByVal pblnSecure As Boolean, ByVal pstrAction As String, ByVal pstrOrderNumber As String)
@@ -807,9 +830,9 @@ Partial Public Class frmListOrders
     Private Sub setTaskbarItemClicked(ByVal pblnHide As Boolean)
         If pblnHide Then Me.Hide()
     End Sub
-    ''' <summary>The list's columns are read before a request.</summary>
-    Private Sub InitializeETIScreens(ByVal pblnForce As Boolean)
-        setColumnOrder()
+    ''' <summary>The positions of the list's columns are read again when asked.</summary>
+    Private Sub InitializeETIScreens(ByVal pblnReadColumns As Boolean)
+        If pblnReadColumns Then setColumnOrder()
     End Sub
     ''' <summary>A message of the notification handling, in the window's status bar.</summary>
     Private Sub mDisplayMessage(ByVal pstrMessage As String)
@@ -818,14 +841,17 @@ Partial Public Class frmListOrders
     Private Sub SetScrollTrue()
         vsvlistOrders.Scrollable = True
     End Sub
-    ''' <summary>Cancels the chosen order through the order connection.</summary>
+    ''' <summary>Cancels the chosen orders through the broadcast connection by their trade numbers; False when it cannot.</summary>
     Private Function CancelOrderViaSocket() As Boolean
-        CancelOrderNew()
-        Return True
+        Return CancelParams(GetTraAnno(False), strKey_Empty)
     End Function
-    ''' <summary>The transaction code of the chosen order.</summary>
-    Private Function GetTraAnno(ByVal pblnAll As Boolean) As String
-        Return vsvlistOrders.GetSelectedValue(Constants.Orders.OE_TRANSCODE)
+    ''' <summary>The trade numbers of the chosen orders, each followed by a pipe.</summary>
+    Private Function GetTraAnno(ByVal pblnChecked As Boolean) As String
+        Dim lobjNumbers As New System.Text.StringBuilder
+        For Each lstrNumber As String In GetChosenValues(strKey_TRADE_NO, pblnChecked)
+            lobjNumbers.Append(lstrNumber).Append(strKey_Pipe)
+        Next
+        Return lobjNumbers.ToString
     End Function
     ''' <summary>Sends a new limit price for several orders through the order connection; False when it is not connected or the server refuses.</summary>
     Private Function EnableMultiOrdersEdit(ByVal pstrOrderIds As String, ByVal pstrQuantity As String, ByVal pstrLimitPrice As String, ByVal pstrExchange As String, ByVal pstrMarket As String) As Boolean
@@ -835,9 +861,13 @@ Partial Public Class frmListOrders
         Dim lobjReply As New RecordHelper(GetDataFromInteractiveServer(Constants.Orders.SERVLET_NAME_EDIT_ORDER, lstrNames, lstrValues))
         Return lobjReply.getField(0, 0) = SOCKET_FLAG_SUCCESS
     End Function
-    ''' <summary>F5 lists the book again.</summary>
+    ''' <summary>F5 shows the book's filter: the docked contents of the window, or its filter panel where it docks none.</summary>
     Private Sub OnF5Key(ByVal pobjDockManager As Object, ByVal pblnDocked As Boolean)
-        ListOrder()
+        If pobjDockManager IsNot Nothing Then
+            pobjDockManager.ShowAllContents()
+        Else
+            pnltop.Visible = True
+        End If
     End Sub
     ''' <summary>The account prefix of the broker's back office.</summary>
     Private Function CURRENT_PREFIX() As String
@@ -936,18 +966,18 @@ Partial Public Class frmListOrders
     Private Const RECORD_DIVIDER As String = Delimiters.RecordDelimiter
     Private Const strKey_Zero As String = "0"
     Private Const strKey_No As String = "N"
-    Private Const STR_Y As String = "Y"
+    Private Const STR_Y As String = Constants.General.STR_Y
     Private Const strKey_False As String = "False"
     Private Const strKey_BUY As String = "BUY"
     Private Const strKey_BS As String = "B/S"
-    Private Const SUCCESS_CODE As String = "0"
-    Private Const SOCKET_FLAG_SUCCESS As String = "0"
-    Private Const SUCCESS_FLAG_DOT As String = "0"
+    Private Const SUCCESS_CODE As String = Constants.General.SUCCESS_FLAG
+    Private Const SOCKET_FLAG_SUCCESS As String = Constants.General.SUCCESS_FLAG
+    Private Const SUCCESS_FLAG_DOT As String = Constants.General.SUCCESS_FLAG
     Private Const FAILURE_FLAG_TWO As String = "2"
     Private Const MODIFY_ORDER_ERROR_CODE As String = "1"
     Private Const constGCAll As String = "ALL"
     Private Const ALL_OBJECT As String = "ALL"
-    Private Const OWN As String = "OWN"
+    Private Const OWN As String = Constants.General.OWN
     Private Const Customer As String = "CUSTOMER"
     Private Const CODEWH As String = "WH"
     Private Const M_STR_DATAUNAKWN As String = "UNKNOWN"
@@ -968,14 +998,10 @@ Partial Public Class frmListOrders
     Private Const IS_OPERATOR As String = " IS "
     Private Const GREATERTHAN_OPR As String = " >= "
     Private Const LESSTHAN_OPR As String = " <= "
-    Private Const MKT_EQUITY As String = Constants.General.MKT_EQUITY
-    Private Const MKT_EGR As String = "EGR"
-    Private Const MKT_DERIVATIVE As String = "DERIVATIVE"
-    Private Const EX_NCDEX As String = "NCDEX"
     Private Const MKT_COMMODITIES_VALUE As String = Constants.General.MKT_COMMODITIES_VALUE
-    Private Const EX_MCX_VALUE As String = "MCX"
-    Private Const EX_DGCX_VALUE As String = "DGCX"
-    Private Const EQUITY As String = "EQ"
+    Private Const EX_MCX_VALUE As String = Constants.General.EX_MCX_VALUE
+    Private Const EX_DGCX_VALUE As String = Constants.General.EX_DGCX_VALUE
+    Private Const EQUITY As String = StringConstants.EQUITY
     Private Const MKT_STRING_NORMAL As String = "NORMAL"
     Private Const MKT_STRING_SPOT As String = "SPOT"
     Private Const PRODUCT_TYPE_F_AND_O As String = "F&O"
@@ -988,11 +1014,11 @@ Partial Public Class frmListOrders
     Private Const constFuncCodeGetExecutedOrd As String = "GetExecutedOrders"
     Private Const constFuncCodeGetAuction As String = "GetAuctionOrders"
     Private Const constFuncCodeGetOrdLogFlt As String = "GetOrderLog"
-    Private Const SCREEN_LIST_ORDER As String = "frmListOrders"
     Private Const _TokenColumnName As String = "TOKEN"
     Private Const OE_QUANTITY As String = "Quantity"
     Private Const OE_LIMIT_PRICE As String = "LimitPrice"
     Private Const GetDateFilter As String = "HH:mm:ss"
+    Private Const MSG_NOTIFICATION_CANCEL_ORDER_PLACED As String = "Cancellation of the order placed at "
     Private Const ORDERFAILED As String = "Order failed"
     Private Const ORDEREDITENTERED As String = "Order modification entered at "
     Private Const M_STR_ORDER_EDIT_BROKER As String = "B"
@@ -1199,10 +1225,31 @@ Partial Public Class frmListOrders
     Private strGroupEntity As String = ""
     Private PENDING_STATUS_INDEX As String = "0"
     Private ORDER_ENTRY_CONFIRMATION As Integer = 0
-    Private USER_TYPE_NORMAL As Integer = 0
+    ''' <summary>The names of the NCDEX and ZALVITRO exchanges, as the exchange table sets them at the start.</summary>
+    Private ReadOnly Property EX_NCDEX As String
+        Get
+            Return Constants.General.EX_NCDEX
+        End Get
+    End Property
+    Private ReadOnly Property EX_ZALVITRO As String
+        Get
+            Return Constants.General.EX_ZALVITRO
+        End Get
+    End Property
+    Private ReadOnly Property USER_TYPE_NORMAL As Integer
+        Get
+            Return Constants.UserBean.USER_TYPE_NORMAL
+        End Get
+    End Property
+    Private ReadOnly Property SCREEN_LIST_ORDER As String
+        Get
+            Return Constants.ScreenConstants.SCREEN_LIST_ORDER
+        End Get
+    End Property
 #End Region
 
 #Region "Controls the layout lacks"
+    Friend WithEvents CmpButton1 As New GUI.cmpButton
     Private WithEvents txtActualsBuy As New GUI.cmpTextbox
     Private WithEvents txtActualsSell As New GUI.cmpTextbox
     Private WithEvents txtEditOrderLock As New GUI.cmpTextbox
@@ -1251,11 +1298,10 @@ Partial Public Class frmListOrders
     Private SelectedOrderExchange As String
     Private strSortedWindow As String
     Private g_blnIsCellEdit As Boolean
-    Private g_blnIsCellEditStarted As Boolean
+    Private g_blnIsCellEditStarted As Integer
     Private frmFastOrderEntry As frmFastOrderEntryPanel
     Private frmFloatingOrder_F As frmFloatingOrder
     Private frmFloatingOrder_Refence As frmFloatingOrder
-    Private M_OBJLASTREFTIME As frmListOrders
     Private g_sqlConn_Transaction As SqlClient.SqlConnection
     Private g_sqlConn_Transaction_1 As SqlClient.SqlConnection
 #End Region

@@ -16,6 +16,7 @@ Partial Public Class frmListNetPosition
         AddHandler Me.MdiChildActivate, AddressOf frmListNetPosition_MdiChildActivate
         AddHandler Me.MouseEnter, AddressOf frmListNetPosition_MouseEnter
         AddStatusStripItems()
+        sbarStatusStrip.Items.Add(tsslNetMTMPL)
     End Sub
 
     ''' <summary>

@@ -21,6 +21,7 @@ Partial Public Class frmListNetPosition_TradeWise
         AddHandler btnClose.Click, AddressOf CloseList_Click
         AddHandler lstNetPosition.ItemsChanged, AddressOf OnItemsChanged
         AddStatusBarItems()
+        sbarStatusStrip.Items.Add(tslblNetMTMPL)
     End Sub
 
     ''' <summary>

@@ -26,6 +26,12 @@ Partial Public Class FrmMTMBlockedUser
     ''' <summary>The session's window settings under the names that the window reads.</summary>
     Private NotInheritable Class ModGlobalVariables
         Public Const IsTabControlHotkeyEnabled As Boolean = False
+        ''' <summary>The window that owns the windows opened from the tab control's hot keys: the main window.</summary>
+        Public Shared ReadOnly Property ConinuousOnOrderInfoForm As Form
+            Get
+                Return gfrmMDIMain
+            End Get
+        End Property
         Public Shared ReadOnly Property FormInstanceNetPosition As Hashtable
             Get
                 Return Settings.htOpenForms

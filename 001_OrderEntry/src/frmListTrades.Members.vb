@@ -454,4 +454,16 @@ Partial Public Class frmListTrades
         ShowTotals(Nothing)
     End Sub
 
+    ''' <summary>Hands the screen layout the trades database.</summary>
+    Private Sub GetDatabaseConnectionEventHandler(ByRef pobjDatabaseConn As System.Data.SqlClient.SqlConnection, ByVal pintScreenId As Integer)
+        pobjDatabaseConn = LocalStore
+    End Sub
+
+    ''' <summary>The search panel and the book's buttons are locked while a request is out.</summary>
+    Private Sub EnableControls(ByVal pblnEnable As Boolean)
+        mLeftPnlCtrl.Enabled = pblnEnable
+        cmdFind.Enabled = pblnEnable
+        pnlButtons.Enabled = pblnEnable
+    End Sub
+
 End Class

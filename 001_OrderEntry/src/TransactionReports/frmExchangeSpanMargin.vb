@@ -109,7 +109,7 @@ Public Class frmExchangeSpanMargin
                     ' whose text is in the second field. Otherwise the whole reply fills the list.
                     ' A non-numeric first field throws and is only logged.
                     If CInt(vres.getField(0, 0)) > 0 Then
-                        MessageBox(Me, vres.getField(0, 1), XWO, Text, MessageBoxIcon.Asterisk)
+                        ShowMessageBox(Me, vres.getField(0, 1), XWO, Text, MessageBoxIcon.Asterisk)
                     Else
                         ctlInheritedList.SetMessage(vres)
                     End If

@@ -9,19 +9,19 @@ Partial Public Class frmTransferInstitutionalPosition
     Friend Const g_BlnExchanges As Boolean = False
 
     ''' <summary>Exchange and market lookups, contract lookups, the signed-in user: the session's ones.</summary>
-    Private Shared ReadOnly Property g_UtilityEMS As UtilityEMS
+    Private Shared ReadOnly Property g_UtilityEMS As Utilities.UtilitiesHelper.UtilityEMS
         Get
             Return gobjUtilityEMS
         End Get
     End Property
 
-    Private Shared ReadOnly Property g_ContractCache As UtilityScript
+    Private Shared ReadOnly Property g_ContractCache As Utilities.UtilitiesHelper.UtilityScript
         Get
             Return gobjUtilityScript
         End Get
     End Property
 
-    Private Shared ReadOnly Property g_LoginDetails As UtilityLoginDetails
+    Private Shared ReadOnly Property g_LoginDetails As Utilities.UtilitiesHelper.UtilityLoginDetails
         Get
             Return gobjUtilityLoginDetails
         End Get

@@ -92,7 +92,12 @@ Partial Public Class frmAdminMarginSummary
 
     Friend Const MarginSummaryReconfirm As String = "MarginSummaryReconfirm"
 
-    Friend Shared g_htKeyToColumnKeyMaps As Hashtable
+    ''' <summary>The key map's column maps of the forms, which GetValue reads.</summary>
+    Private Shared ReadOnly Property g_htKeyToColumnKeyMaps As Hashtable
+        Get
+            Return FormColumnHash
+        End Get
+    End Property
 
     Friend Const GetPositionSummaryValueException As String = "GetPositionSummaryValueException"
 

@@ -18,7 +18,7 @@ Partial Public Class frmListTrades
 
 #Region "Private Members"
 
-    Private MySpecialSearchParams() As String
+    Private MySpecialSearchParams(22) As String
 
     Private m_bListTradeCellClicked As Boolean
     Private m_iSearchExchangeColumn As Int16

@@ -18,8 +18,8 @@ Partial Public Class frmListTrades
     End Function
 
 #Region " Private Member Variables "
-    Private mstrArguments() As String
-    Private mstrHistoryArguments() As String
+    Private mstrArguments(22) As String
+    Private mstrHistoryArguments(8) As String
     Private mblnIsCheckedForTrader As Boolean
     Private mintOrderByColumn As Short
     Private mintOrderSortStyle As Short

@@ -3,7 +3,12 @@
 ''' </summary>
 Partial Public Class frmListTrades
 
-    Friend Shared p_objKeyMapReason As Object
+    ''' <summary>The key map's column maps of the forms, which GetValue reads.</summary>
+    Private Shared ReadOnly Property p_objKeyMapReason As Hashtable
+        Get
+            Return FormColumnHash
+        End Get
+    End Property
 
     Friend NotInheritable Class FunctionKeysIDs
         Public Const ID_118 As String = "ID_118"
@@ -134,12 +139,17 @@ Partial Public Class frmListTrades
 
     Friend Const FIELDTICKSIZE As String = "FIELDTICKSIZE"
 
-    ''' <summary>The search asks the server for the trades of the current filter.</summary>
+    ''' <summary>
+    ''' A search: a record that came in goes through the local update path; otherwise the server is
+    ''' asked for the trades of the current filter (the search names and the values LoadBook set).
+    ''' </summary>
     Private Sub FindTrades(ByVal pblnGetValuesFromControl As Boolean, ByVal pblnSetPrefix As Boolean, ByVal pstrTrdNum As String, ByVal pstrUsId As String, ByVal pstrExch As String, ByVal pstrToken As String, ByVal pstrTrdOrdNum As String, ByVal pobjRecordHelper As RecordSplitter.RecordHelper)
-        SetPrefix(pblnSetPrefix)
         If pobjRecordHelper IsNot Nothing Then
-            DisplayResult(Nothing, pobjRecordHelper)
+            GetAllData(pblnGetValuesFromControl, pblnSetPrefix, pstrTrdNum, pstrUsId, pstrExch, pstrToken, pstrTrdOrdNum, pobjRecordHelper)
         Else
+            SetPrefix(pblnSetPrefix)
+            strFilterFlags = MySpecialSearchParams
+            strSenderCompIDs = mstrArguments
             RequestTrades()
         End If
     End Sub
@@ -408,9 +418,9 @@ Partial Public Class frmListTrades
 
     Private mobjSelectedRecord As RecordSplitter.RecordHelper
 
-    ''' <summary>The form opens inside the main window.</summary>
+    ''' <summary>Runs after InitializeComponent: the search panel works for the signed-in user.</summary>
     Private Sub InitializeFormSettings()
-        If gfrmMDIMain IsNot Nothing AndAlso gfrmMDIMain.IsMdiContainer Then MdiParent = gfrmMDIMain
+        mLeftPnlCtrl.LoginDetails = gobjUtilityLoginDetails
     End Sub
 
     ''' <summary>The open windows in order: the session's list.</summary>

@@ -3,6 +3,7 @@ Imports System.Web
 Imports Constants
 Imports FasTradeListview
 Imports ZALRORO
+Imports fn = a.fn
 Imports Utilities
 Imports GUI
 Imports Infrastructure

@@ -393,8 +393,9 @@ Partial Public Class frmListTrades
 
     Friend Shared mblnSearchOnEnterPressed As Boolean
 
+    ''' <summary>The totals follow the rows that the filter leaves shown.</summary>
     Private Sub AddFilterData()
-        IsOwnFiltered = True
+        ShowTotals(Nothing)
     End Sub
 
     Friend Shared ReadOnly GetTokenbaseArr As Char() = {"|"c}
@@ -412,11 +413,10 @@ Partial Public Class frmListTrades
         RefreshTrades()
     End Sub
 
+    ''' <summary>Nothing clears the selection of the list, as before the filter is rebuilt.</summary>
     Private Sub SetSelectedRecord(ByVal pobjRecordHelper As RecordSplitter.RecordHelper)
-        mobjSelectedRecord = pobjRecordHelper
+        If pobjRecordHelper Is Nothing Then lstOrders.SelectedIndices.Clear()
     End Sub
-
-    Private mobjSelectedRecord As RecordSplitter.RecordHelper
 
     ''' <summary>Runs after InitializeComponent: the search panel works for the signed-in user.</summary>
     Private Sub InitializeFormSettings()

@@ -244,5 +244,11 @@ namespace CommonFrontEnd.Model.Institution
                 NotifyPropertyChanged(x => x.Isselected);
             }
         }
+
+        // The properties name themselves through a lambda on this class.
+        private void NotifyPropertyChanged<TValue>(System.Linq.Expressions.Expression<System.Func<BrokerEmpanelmentModel, TValue>> property)
+        {
+            NotifyPropertyChanged(((System.Linq.Expressions.MemberExpression)property.Body).Member.Name);
+        }
     }
 }

@@ -99,10 +99,10 @@ namespace CommonFrontEnd.Model.Institution
         public string Quantity { get => quantity; set { quantity = value; NotifyPropertyChanged(nameof(Quantity)); } }
         public string UserInstId { get => userInstId; set => userInstId = value; }
         /// <summary>
-        /// Every assignment also asks the window manager to recompute the total, even when the
+        /// Every assignment also asks the quick split window to recompute the total, even when the
         /// value is unchanged, and runs after the notification so the refresh reads the new value.
         /// </summary>
-        public string TotalValue { get => totalValue; set { totalValue = value; NotifyPropertyChanged(nameof(TotalValue)); WindowManager_BTID2005.GetInstance.RefreshTotalValue(); } }
+        public string TotalValue { get => totalValue; set { totalValue = value; NotifyPropertyChanged(nameof(TotalValue)); CommonFrontEnd.ViewModel.Institution.ParentQuickSplitVM.GetInstance.TotalValueChanged(); } }
         public string ZalvitroLTP { get => zalvitroLTP; set { zalvitroLTP = value; NotifyPropertyChanged(nameof(ZalvitroLTP)); } }
         public string NseLTP { get => nseLTP; set => nseLTP = value; }
         public string Account { get => account; set { account = value; NotifyPropertyChanged(nameof(Account)); } }

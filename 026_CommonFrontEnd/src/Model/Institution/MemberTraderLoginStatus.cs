@@ -30,5 +30,11 @@ namespace CommonFrontEnd.Model.Institution
                 _LogOnStatus = value;
             }
         }
+
+        // The properties name themselves through a lambda on this class.
+        private void NotifyPropertyChanged<TValue>(System.Linq.Expressions.Expression<System.Func<MemberTraderLoginStatus, TValue>> property)
+        {
+            NotifyPropertyChanged(((System.Linq.Expressions.MemberExpression)property.Body).Member.Name);
+        }
     }
 }

@@ -739,5 +739,11 @@ namespace CommonFrontEnd.Model.Institution
                 NotifyPropertyChanged(x => x.SplitPercentExecution);
             }
         }
+
+        // The properties name themselves through a lambda on this class.
+        private void NotifyPropertyChanged<TValue>(System.Linq.Expressions.Expression<System.Func<OTPositionModel, TValue>> property)
+        {
+            NotifyPropertyChanged(((System.Linq.Expressions.MemberExpression)property.Body).Member.Name);
+        }
     }
 }

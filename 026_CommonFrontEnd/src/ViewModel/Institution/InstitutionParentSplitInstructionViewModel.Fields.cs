@@ -1,0 +1,49 @@
+namespace CommonFrontEnd.ViewModel.Institution
+{
+    using System.Collections.Generic;
+    using System.Collections.ObjectModel;
+    using System.IO;
+    using CommonFrontEnd.Model.Institution;
+    using CommonFrontEnd.Processor.INST;
+
+    // The fields that the other parts of this class read and write but that none declares.
+    public partial class InstitutionParentSplitInstructionViewModel
+    {
+        // Backing fields of the visibility switches and of the bound lists.
+        private static bool 슩슲;
+        private static bool 슩싑;
+        private static bool 슩싾;
+        private static bool 슩쌓;
+        private static bool 슩쌖;
+        private static string 슩쌑;
+        private bool 쌔싆;
+        private bool 쌔싪;
+        private ObservableCollection<string> 쌔싽;
+        private List<BrokerEmpanelmentModel> 쌔쌃;
+
+        // The four detail columns of the institution error log (CommonFunctions.WriteIntoInstitueErrorLogFile).
+        private string 슩싷;
+        private string 슩승;
+        private string 슩쌂;
+        private string 슩싞;
+
+        // The export of all parent instructions reads the grid's list.
+        private ObservableCollection<ParentInstructionModel> 슩슼 => ParentInstructionList;
+
+        // One line of a batch file, queued in BatchOrderQueue.
+        private string[] 슩쌎;
+
+        // The allocation report file being written.
+        private FileStream 쌔쌕;
+        private StreamWriter 쌔슮;
+
+        // Parent instruction id -> its split instruction ids, for the allocation report.
+        private Dictionary<int, List<int>> 쌔슺;
+        private Dictionary<int, List<int>> 쌔싊;
+
+        private INSTAuthenticationProcessor 쌔싙;
+
+        // The parent instruction being built from a batch file line.
+        private ParentInstructionModel 쌔쌞;
+    }
+}

@@ -27,6 +27,12 @@ namespace CommonFrontEnd.ViewModel.Institution
         private string 슩쌂;
         private string 슩싞;
 
+        // The same four columns, as the parent instruction checks fill them.
+        private string str_dealerID;
+        private string BuySellType;
+        private string InstType;
+        private string str_scripType;
+
         // The export of all parent instructions reads the grid's list.
         private ObservableCollection<ParentInstructionModel> 슩슼 => ParentInstructionList;
 

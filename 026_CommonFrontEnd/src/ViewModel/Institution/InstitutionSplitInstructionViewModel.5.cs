@@ -441,12 +441,12 @@ namespace CommonFrontEnd.ViewModel.Institution
                         }
 
                         // The date and time are validated only when the start is not immediate or
-                        // the end is custom. SelectedDateTime reports its result through 쌘싽
+                        // the end is custom. DateTimeValidation reports its result through _isStartTimeNow
                         // instead of a return value.
                         if (!this.IsStartTime || this.IsEndTimeCustom)
                         {
-                            this.SelectedDateTime(ParentInstructionID, SplitLatestInstructionID);
-                            if (!this.쌘싽)
+                            this.DateTimeValidation(ParentInstructionID, SplitLatestInstructionID);
+                            if (!this._isStartTimeNow)
                             {
                                 return;
                             }

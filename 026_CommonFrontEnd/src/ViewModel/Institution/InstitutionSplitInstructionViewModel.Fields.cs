@@ -1,5 +1,6 @@
 namespace CommonFrontEnd.ViewModel.Institution
 {
+    using System.Collections.Generic;
     using System.Text.RegularExpressions;
     using CommonFrontEnd.Model.Institution;
     using CommonFrontEnd.Processor.INST;
@@ -26,13 +27,32 @@ namespace CommonFrontEnd.ViewModel.Institution
         // The split quantity before a modification.
         private long 쌘쌞;
 
-        // SelectedDateTime's result: the chosen start and end times are valid.
-        private bool 쌘싽;
-
         // The instructions being sent (ETI 4031 and 4032).
         private ParentInstructionModel 쌘슨;
         private MainInstructionModel 쌘쌃;
 
         private INSTAuthenticationProcessor 슩쌋;
+
+        // The session, read as AppData.
+        private static MarketWatch.Shared.SessionData AppData => MarketWatch.Shared.SessionData.GETInstance;
+
+        // The split flag of the instruction being sent, which the replies are matched against.
+        private static string SplitAUD => SplitInstrcutionModelDeclaration.SplitAUD;
+
+        // The same no-parent entry, as the time checks read it.
+        private string _parentID => 쌘쌕;
+
+        // The split instructions of a quick split and of a bulk price change, sent one by one.
+        private List<MainInstructionModel> normalSplitInstructionModels = new List<MainInstructionModel>();
+        private List<MainInstructionModel> splitBulkChangeInstructionModels = new List<MainInstructionModel>();
+        private int qsplitsUBmitted;
+        private int successSplitCount;
+
+        // The start and end time checks' log columns.
+        private string _startTimeCompareErrMsg;
+        private string _endTimeCompareErrMsg;
+        private string _endTimeCompareErrMsg1;
+        private string _endTimeCompareErrMsg2;
+        private bool _isStartTimeNow;
     }
 }

@@ -873,6 +873,12 @@ Partial Class BuySellFuturesControl
     ''' <summary>The exchange list that the commodity and currency checks read.</summary>
     Friend WithEvents 큕 As New GUI.cmpCombobox
 
+    ''' <summary>
+    ''' The form of the good-till base date, which CDate reads back: the day as the masters show
+    ''' dates (for example 29-Apr-2019).
+    ''' </summary>
+    Friend Const DateFormat As String = "dd-MMM-yyyy"
+
 End Class
 
 End Namespace

@@ -3,8 +3,16 @@
 ''' </summary>
 Partial Class frm6A_7A
 
+    ''' <summary>
+    ''' The texts of the window's request and reply. They are not in the tree: each is a
+    ''' placeholder made from its own name.
+    ''' </summary>
     Friend NotInheritable Class ActualTrade
-        Public Const TradeConstants As String = "TradeConstants"
+        Friend NotInheritable Class TradeConstants
+            Friend NotInheritable Class Order
+                Public Const REQ_6A_7A_ENTRY As String = "REQ_6A_7A_ENTRY"
+            End Class
+        End Class
     End Class
 
     Friend BOWeb As Object
@@ -46,7 +54,9 @@ Partial Class frm6A_7A
     Friend Const Segment As String = "Segment"
 
     Friend NotInheritable Class TradeConstants
-        Public Const Order As String = "Order"
+        Friend NotInheritable Class Order
+            Public Const CLOSE_OUT As String = "CLOSE_OUT"
+        End Class
     End Class
 
     Friend NotInheritable Class TransactionType

@@ -51,4 +51,46 @@ Partial Class frmModifyAuction
         Return modMDI.GetDataFromServer(pstrServlet, pstrParameters, pstrValues, pblnSecure, pobjDelegate, pblnIsOrderBook, pstrOrderNumber)
     End Function
 
+    ''' <summary>The order's fields under the names the main window fills them by when it opens the editor.</summary>
+    Friend ReadOnly Property LBL_EXCHANGE As GUI.cmpLabel
+        Get
+            Return lblExchvalue
+        End Get
+    End Property
+    Friend ReadOnly Property LBL_TOKEN As GUI.cmpLabel
+        Get
+            Return lblSymbolDisplay
+        End Get
+    End Property
+    Friend ReadOnly Property LBL_SERIES As GUI.cmpLabel
+        Get
+            Return lblSeriesDisplay
+        End Get
+    End Property
+    Friend ReadOnly Property LBL_AUCTION_NO As GUI.cmpLabel
+        Get
+            Return lblAuctionNoDisplay
+        End Get
+    End Property
+    Friend ReadOnly Property TXTVOLUME As GUI.cmpTextbox
+        Get
+            Return txtQtyDisplay
+        End Get
+    End Property
+    Friend ReadOnly Property TXT_PRICE As GUI.cmpTextbox
+        Get
+            Return txtPriceDisplay
+        End Get
+    End Property
+    Friend ReadOnly Property LBL_ID As GUI.cmpLabel
+        Get
+            Return lblAuctionId
+        End Get
+    End Property
+    Friend ReadOnly Property TXT_PORTFOLIO_NO As LoginBackOfficeIdControl.BackOffice
+        Get
+            Return ctlBackOfficeId
+        End Get
+    End Property
+
 End Class

@@ -240,7 +240,11 @@ Partial Class frmMultiLegMW_1
         Return Nothing
     End Function
 
-    Friend getMarketWatchControl As Object
+    Friend ReadOnly Property getMarketWatchControl As MultiLegMW.MultiLegMW
+        Get
+            Return ctlMarketWatch
+        End Get
+    End Property
 
     Friend Function getRowDataForServer(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing) As Object
         Return Nothing
@@ -553,8 +557,17 @@ Partial Class frmMultiLegMW_1
     Friend Sub mtmrGreekRefreshTimer_Elapsed(ByVal sender As Object, ByVal e As EventArgs)
     End Sub
 
-    ''' <summary>The window's multi-leg grid.</summary>
-    Friend WithEvents MultiLegMW1 As New MultiLegMW.MultiLegMW
+    ''' <summary>The window's multi-leg grid (the designer's ctlMarketWatch).</summary>
+    Friend ReadOnly Property MultiLegMW1 As MultiLegMW.MultiLegMW
+        Get
+            Return ctlMarketWatch
+        End Get
+    End Property
+
+    ''' <summary>The keys of every leg of every row, as the broadcast subscriptions of the watch name them.</summary>
+    Public Function GetAllSecurities() As String
+        Return ctlMarketWatch.GetKeys(-1, -1)
+    End Function
 
     Friend Const MW_CAPTION As String = "MW_CAPTION"
 

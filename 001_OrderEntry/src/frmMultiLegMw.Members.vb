@@ -934,4 +934,7 @@ Partial Class frmMultiLegMW
 
     Friend Const SPACE As String = " "
 
+    ''' <summary>Whether the market watches show their title bar (the user's setting, shared by all of them).</summary>
+    Public Shared Property SHOW_TITLE_BAR As Boolean
+
 End Class

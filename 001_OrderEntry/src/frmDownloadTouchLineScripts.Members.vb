@@ -33,4 +33,10 @@ Partial Class frmDownloadTouchLineScripts
 
     Friend Const URLTOUCHLINE As String = "URLTOUCHLINE"
 
+    ''' <summary>
+    ''' The marker after which the touchline download's reply holds the scrips. Its text is not in
+    ''' the tree: a placeholder made from its name.
+    ''' </summary>
+    Friend Const EOF As String = "EOF"
+
 End Class

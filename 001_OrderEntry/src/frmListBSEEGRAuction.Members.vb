@@ -3,8 +3,14 @@
 ''' </summary>
 Partial Class frmListBSEEGRAuction
 
+    ''' <summary>
+    ''' The screen id the designer gives the list before the load sets the exchange's own; a
+    ''' placeholder made from its name.
+    ''' </summary>
     Friend NotInheritable Class AllScreens
-        Public Const AllScreenIdConstants As String = "AllScreenIdConstants"
+        Friend NotInheritable Class AllScreenIdConstants
+            Public Const SCREEN_LIST_AUCTIONS As String = "SCREEN_LIST_AUCTIONS"
+        End Class
     End Class
 
     Friend BOLT As Object

@@ -23,6 +23,7 @@ using CommonFrontEnd.Model.Order;
 using System.Diagnostics;
 using CommonFrontEnd.ViewModel;
 using CommonFrontEnd.View.OtherTerminal;
+using static CommonFrontEnd.Processor.INST.CommonStaticStrings;
 
 namespace CommonFrontEnd.Processor.INST
 {
@@ -36,7 +37,7 @@ namespace CommonFrontEnd.Processor.INST
     /// needed between a request and its reply is kept in static fields, so at most one request of
     /// each kind should be in flight.
     /// </summary>
-    public class INSTAuthenticationProcessor : BaseRequest
+    public partial class INSTAuthenticationProcessor : BaseRequest
     {
         /// <summary>
         /// When these are null, the other-terminal order and position handlers update memory only

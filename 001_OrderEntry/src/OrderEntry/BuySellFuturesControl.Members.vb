@@ -868,6 +868,11 @@ Partial Class BuySellFuturesControl
         objDOrdEntry.OptionType = cmpContractSelector.OptionType
     End Sub
 
+    Friend WithEvents BackOffice As LoginBackOfficeIdControl.BackOffice
+
+    ''' <summary>The exchange list that the commodity and currency checks read.</summary>
+    Friend WithEvents 큕 As New GUI.cmpCombobox
+
 End Class
 
 End Namespace

@@ -13,7 +13,7 @@ Public Class MenuDataAccess
 
     Public Sub New(ByVal plngUserId As Long)
         KeyMaps.KeyMapController.CopyKeyMapToNumericalFolder(plngUserId, Designing.GlobalValues.AssemblyVersion)
-        ZALRORO.LocalDbUtility.OpenUserSpecificDatabase(Connection, plngUserId, Constants.General.DATABASE_KEYMAP, False)
+        Utilities.LocalDbUtility.OpenUserSpecificDatabase(Connection, plngUserId, Constants.General.DATABASE_KEYMAP, False)
     End Sub
 
     ''' <summary>

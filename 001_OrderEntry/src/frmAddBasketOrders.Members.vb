@@ -5,8 +5,12 @@ Partial Public Class frmAddBasketOrders
 
     Friend Shared AdminUserIdColumn As Object
 
-    Friend Shared Sub BasketName(ByVal ParamArray args() As Object)
-    End Sub
+    ''' <summary>The basket name field of an order (the order's own field name).</summary>
+    Friend Shared ReadOnly Property BasketName As String
+        Get
+            Return Constants.OrderBean.f_BasketName
+        End Get
+    End Property
 
     Friend Shared BasketOrderFlag As Object
 

@@ -11,8 +11,7 @@ Partial Public Class frmAddEditUserBankDetails
 
     Friend Const REQUEST_INSERT_UPDATE_BANK_DETAILS As String = "REQUEST_INSERT_UPDATE_BANK_DETAILS"
 
-    Friend Shared Sub ROWSTATE(ByVal ParamArray args() As Object)
-    End Sub
+    Friend Const ROWSTATE As String = "ROWSTATE"
 
     Friend Const SUCCESS_FLAG As String = "SUCCESS_FLAG"
 

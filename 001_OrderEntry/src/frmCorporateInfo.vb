@@ -70,7 +70,7 @@ Public Class frmCorporateInfo
         ' Symbols are loaded per exchange, so the old symbol is cleared and the choices are
         ' reloaded.
         ctlSymbols.Text = a.fn.퀈()
-        ctlSymbols.Choices = gobjUtilityScript.get_GetScriptSymbols(gobjUtilityEMS.GetExchangeId(cboExchange), Constants.General.MKT_EQUITY_VALUE, a.fn.퀈(), a.fn.퀈(), False, False, a.fn.퀈(), a.fn.퀈())
+        ctlSymbols.Choices = gobjUtilityScript.GetScriptSymbols(gobjUtilityEMS.GetExchangeId(cboExchange), Constants.General.MKT_EQUITY_VALUE, a.fn.퀈(), a.fn.퀈(), False, False, a.fn.퀈(), a.fn.퀈())
     End Sub
 
     ''' <summary>

@@ -4,6 +4,7 @@ Imports Constants.ConstantsSocket
 Imports Constants.ConstantsOrder
 Imports CommonDialog
 Imports My.Resources
+Imports Enums = frmExchangeLimit
 
 Public Class frmExchangeLimit
     Inherits GUI.cmpForm

@@ -338,7 +338,7 @@ Partial Public Class frmListBankTransactions
                 End If
                 If 퀡큍(7) IsNot Nothing AndAlso 퀡큍(7).Trim.Length > Constants.General.ZERO AndAlso
                      Not String.IsNullOrWhiteSpace(objDerivativeScript.OptionType) AndAlso
-                       Not (퀡큍(7).Trim.StartsWith(objDerivativeScript.OptionType.ToCharArray(0))) Then       'Option Type other than selected in current screen.
+                       Not (퀡큍(7).Trim.StartsWith(objDerivativeScript.OptionType.ToCharArray()(0))) Then       'Option Type other than selected in current screen.
                     blnResult = True
                 End If
             End If

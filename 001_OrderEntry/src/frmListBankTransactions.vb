@@ -346,10 +346,10 @@ Partial Public Class frmListBankTransactions
                             If Global.큕.퀭.퀿퀚 Then
                                 Dim lobjOCI As Global.큕.퀭.ep = BuildCacheInfo()
                                 If Not Global.큕.퀭.큕(lobjOCI) Then
-                                    큕(Constants.BankTrans.URL_LIST_BANK_TRANSACTIONS, 퀡퀛, 퀡퀗, False, a.fn.퀈(), pstrOrdNum)
+                                    SendRequest(Constants.BankTrans.URL_LIST_BANK_TRANSACTIONS, 퀡퀛, 퀡퀗, False, a.fn.퀈(), pstrOrdNum)
                                 End If
                             Else   'Else part added for Integration Option in Windows 
-                                큕(Constants.BankTrans.URL_LIST_BANK_TRANSACTIONS, 퀡퀛, 퀡퀗, False, a.fn.퀈(), pstrOrdNum)
+                                SendRequest(Constants.BankTrans.URL_LIST_BANK_TRANSACTIONS, 퀡퀛, 퀡퀗, False, a.fn.퀈(), pstrOrdNum)
                             End If
                         End If
                     Else
@@ -420,7 +420,7 @@ Partial Public Class frmListBankTransactions
                     ' attached only once.
                     If 퀡퀖 Is Nothing Then
                         퀡퀖 = New LocalDb.ScreenSQL(Global.큕.퀭.쿾큯.UserId, Constants.ScreenConstants.SCREEN_LIST_ORDER, Global.큕.퀭.퀚퀚, Global.큕.퀭.퀚퀦)
-                        AddHandler 퀡퀖.GetDatabaseConnection, AddressOf Me.큕
+                        AddHandler 퀡퀖.GetDatabaseConnection, AddressOf Me.GetLocalDbReference
                         퀡퀖.NameLocationMap = 퀡퀱 'Note: At the time of initializing we need to sent NameLocationMap for both the cases. If Security has same Location , then ImportBook for Security can by pass
                     End If
                 End If
@@ -471,7 +471,7 @@ Partial Public Class frmListBankTransactions
                         ' reloads the whole book.
                         If pstrOrdNum.Length > 0 Then
                             If pstrOrdTrnsCd = Constants.StockConstants.ORDER_CANCELLATION_CONFIRMATION Then
-                                큕(lstrCurrentRecord, pstrOrdNum, pstrOrdTrnsCd, Nothing)
+                                RefreshGrid(lstrCurrentRecord, pstrOrdNum, pstrOrdTrnsCd, Nothing)
                                 Try
                                     Logger.WriteLog(a.fn.퀝큏)
                                     ' 퀡큍 needs at least five elements. A shorter array is only
@@ -509,14 +509,14 @@ Partial Public Class frmListBankTransactions
                             퀘(CType(Nothing, RecordSplitter.RecordHelper))
                         End If
                     Else
-                        Me.큕(lstrCurrentRecord, pstrOrdNum, pobjRecordHelper.getField(0, 1), pobjRecordHelper)
+                        Me.RefreshGrid(lstrCurrentRecord, pstrOrdNum, pobjRecordHelper.getField(0, 1), pobjRecordHelper)
                     End If
 
                 End If
                 If Global.큕.퀭.퀎퀍 OrElse Global.큕.퀭.퀎퀌 Then
                     If 퀡큋 Is Nothing Then
                         퀡큋 = New LocalDb.ScreenSQL(Global.큕.퀭.쿾큯.UserId, Constants.ScreenConstants.SCREEN_LIST_TRADES, Global.큕.퀭.퀚퀚, Global.큕.퀭.퀚퀦)
-                        AddHandler 퀡큋.GetDatabaseConnection, AddressOf 퀫
+                        AddHandler 퀡큋.GetDatabaseConnection, AddressOf OpenDefaultSettingsTable
                         퀡큋.NameLocationMap = 퀡퀄 'Note: At the time of initializing we need to sent NameLocationMap for both the cases. If Security has same Location , then ImportBook for Security can by pass
                     End If
                 End If
@@ -530,7 +530,7 @@ Partial Public Class frmListBankTransactions
                 Else
                     If Global.큕.퀭.퀎퀍 OrElse Global.큕.퀭.퀎퀌 Then
 
-                        lstrCurrentRecordZALRORO = Me.큕(pstrTrdNum, pstrUsId, pstrExch, pstrToken, pstrOrdNum)
+                        lstrCurrentRecordZALRORO = Me.GetWhereClauseForTrades(pstrTrdNum, pstrUsId, pstrExch, pstrToken, pstrOrdNum)
                         퀡큋.ProcessHeaderData(lstrCurrentRecordZALRORO, pobjRecordHelper)
                         lstrCurrentRecord = a.fn.퀈
                         lstrCurrentRecord = 퀡큋.FullData

@@ -549,7 +549,7 @@ Public Class frmMasters
                 mfrmUserMarginDetail.WindowState = FormWindowState.Maximized
                 mfrmUserMarginDetail.Panel1.Height = 100
                 mfrmUserMarginDetail.AutoScroll = True
-                mfrmUserMarginDetail.pnlFind.Visible = False
+                mfrmUserMarginDetail.pnlSearch.Visible = False
                 mfrmUserMarginDetail.KeyPreview = True
                 AddHandler mfrmUserMarginDetail.KeyDown, AddressOf frmMasters_KeyDown
                 mfrmUserMarginDetail.Show()
@@ -1064,7 +1064,7 @@ Public Class frmMasters
 
                 If Not mfrmUserMarginDetail Is Nothing Then
                     mfrmUserMarginDetail.OpenMargin(ctlBackOffice.SubUserBackOfficeId, ctlBackOffice.SubUserLoginId)
-                    mfrmUserMarginDetail.txtBackOfficeId.SetTxtBackOfficeId = ctlBackOffice.SubUserBackOfficeId
+                    mfrmUserMarginDetail.ctlBackOffice.SetTxtBackOfficeId = ctlBackOffice.SubUserBackOfficeId
                 End If
             Catch ex As Exception
                 Logger.WriteLog(a.fn.큸퀗() & ex.Message.ToString)

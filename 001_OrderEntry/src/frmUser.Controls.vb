@@ -218,7 +218,7 @@ Partial Public Class frmUser
     Friend WithEvents cmdCancelAddress As New GUI.cmpButton
     Friend WithEvents cmdEditAddress As New GUI.cmpButton
     Friend WithEvents cmdSearch As New GUI.cmpButton
-    Friend WithEvents grdAddress As New DataGridView
+    Friend WithEvents grdAddress As New ListView
     Friend WithEvents grpClient As New GUI.cmpGroupBox
     Friend WithEvents grpUserAddDetails As New GUI.cmpGroupBox
     Friend WithEvents lstUser As New ListBox

@@ -367,6 +367,21 @@ Partial Public Class frmUser
         End Sub
     End Class
 
+
+    ''' <summary>The trading rights list of the screen's tab, which the tab code reads as tradingRights.</summary>
+    Private ReadOnly Property tradingRights As UserConfiguration.ListTradingRights
+        Get
+            Return ctlListTradingRights
+        End Get
+    End Property
+
+    ''' <summary>The dealer certificate list of the screen's tab, which the tab code reads as dealerCertificate.</summary>
+    Private ReadOnly Property dealerCertificate As UserConfiguration.ListDealerCertificate
+        Get
+            Return ctlListDealerCertificate
+        End Get
+    End Property
+
 End Class
 
 Namespace MarketWatch.Shared

@@ -49,7 +49,7 @@ Partial Public Class frmUserAlerts
     Friend WithEvents cmbPricerangeVolume As New GUI.cmpCombobox
     Friend WithEvents cmbPriceRangeVolValue As New GUI.cmpCombobox
     Friend WithEvents cmbSecName As New GUI.cmpCombobox
-    Friend WithEvents cmbSymbol As New GUI.cmpCombobox
+    Friend WithEvents cmbSymbol As New GUI.AutoCompleteTextBox
     Friend WithEvents cmbTimeInterval As New GUI.cmpCombobox
     Friend WithEvents cmbTradeVol As New GUI.cmpCombobox
     Friend WithEvents cmbTradeVolValue As New GUI.cmpCombobox

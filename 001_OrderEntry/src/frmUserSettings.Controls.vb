@@ -239,7 +239,7 @@ Partial Public Class frmUserSettings
     Friend WithEvents txtAddMWFutureNoOfExpiry As New GUI.cmpTextbox
     Friend WithEvents txtAddMWOptionStrike As New GUI.cmpTextbox
     Friend WithEvents txtArbitrageOrderVol As New GUI.cmpTextbox
-    Friend WithEvents txtConn As New GUI.cmpTextbox
+    Friend WithEvents txtConn As New ConnectionSettings
     Friend WithEvents txtCorrectionPriceInterval As New GUI.cmpTextbox
     Friend WithEvents txtCorrectionPriceTick As New GUI.cmpTextbox
     Friend WithEvents txtDefaultEx As New GUI.cmpTextbox

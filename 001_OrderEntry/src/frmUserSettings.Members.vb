@@ -562,7 +562,10 @@ Partial Public Class frmUserSettings
     Friend Shared Sub SetDetachIconVisibility(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Shared SetStatusMessage As Object
+    ''' <summary>Shows the text in the screen's status strip.</summary>
+    Friend Sub SetStatusMessage(ByVal pstrMessage As String)
+        sbarTotal.Text = pstrMessage
+    End Sub
 
     Friend Shared ShowAlertToUser As Object
 

@@ -91,6 +91,12 @@ namespace FasTradeListview
         }
 
         public object RowObject { get; set; }
+
+        /// <summary>The sub-item at the column index, or null past the last.</summary>
+        public ListViewSubItem GetSubItem(int index)
+        {
+            return index >= 0 && index < SubItems.Count ? SubItems[index] : null;
+        }
     }
 
     /// <summary>Keeps the rows where a searchable column starts with (or contains) one of the texts.</summary>

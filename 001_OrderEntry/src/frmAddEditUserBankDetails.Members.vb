@@ -3,7 +3,16 @@
 ''' </summary>
 Partial Public Class frmAddEditUserBankDetails
 
-    Friend Const INIT As String = "INIT"
+    ''' <summary>The initial value of the screen's id and boxes: empty.</summary>
+    Friend Const INIT As String = ""
+
+    ''' <summary>The values the screen reads under Constants: the initial value and its font.</summary>
+    Friend NotInheritable Class Constants
+        Public Const INIT As String = frmAddEditUserBankDetails.INIT
+        Friend NotInheritable Class CurrentFont
+            Public Const FontName As String = Global.Constants.CurrentFont.FONT_NAME
+        End Class
+    End Class
 
     Friend Shared objclsGnomeGlobal As Object
 

@@ -25,7 +25,6 @@ namespace Constants
     public static class CurrentFont
     {
         public const string FONT_NAME = "Microsoft Sans Serif";
-        public const string FontName = FONT_NAME;
     }
 
     /// <summary>The Cancel button of the search forms.</summary>

@@ -44,11 +44,11 @@ namespace Constants
         /// Names, codes and texts that the screens read from this class.
         /// </summary>
         public static String BRCODE_EMPTY = "Brcode empty";
-        public static Int32 MINIMUM_DIGIT_FOR_PROGRAM_CODE = 4;
-        public static Int32 MIN_VALUE_FOR_ZALVITRO_BROKER = 1;
+        public static String MINIMUM_DIGIT_FOR_PROGRAM_CODE = "Minimum digit for program code";
+        public static String MIN_VALUE_FOR_ZALVITRO_BROKER = "Min value for zalvitro broker";
         public static String NO_4_DIGIT_FOR_OTHER_EXC = "No 4 digit for other exc";
         public static String PINCODE_EMPTY = "Pincode empty";
-        public static Int32 PINCODE_MINIMUM_LENGTH = 6;
+        public static String PINCODE_MINIMUM_LENGTH = "Pincode minimum length";
         public static String PROGRAMCODE_EMPTY = "Programcode empty";
         public static String SELECT_BROKER_MESSAGE = "Select broker message";
         public static String SELECT_TRADER_MESSAGE = "Select trader message";

@@ -382,19 +382,19 @@ Partial Public Class frmListBankTransactions
 
     Private Function BuildCacheInfo() As Global.큕.퀭.ep
         Dim lobjOCI As New Global.큕.퀭.ep
-        lobjOCI.큕(Constants.ScreenConstants.SCREEN_LIST_ORDER)
+        lobjOCI.큕 = Constants.ScreenConstants.SCREEN_LIST_ORDER
         ' 퀡퀗 must hold at least 20 elements. A shorter or missing array throws here, and since
         ' ListPayments has no Try, the exception reaches its caller.
-        lobjOCI.퀫(퀡퀗(0))
-        lobjOCI.퀈(퀡퀗(1))
-        lobjOCI.퀀(퀡퀗(2))
-        lobjOCI.퀘(퀡퀗(3))
-        lobjOCI.큃(퀡퀗(8))
-        lobjOCI.퀵(CStr(Global.큕.퀭.쿾큯.UserId))
-        lobjOCI.퀭(퀡퀗(14))
-        lobjOCI.쿼(퀡퀗(15))
-        lobjOCI.큨(퀡퀗(18))
-        lobjOCI.큜(퀡퀗(19))
+        lobjOCI.퀫 = 퀡퀗(0)
+        lobjOCI.퀈 = 퀡퀗(1)
+        lobjOCI.퀀 = 퀡퀗(2)
+        lobjOCI.퀘 = 퀡퀗(3)
+        lobjOCI.큃 = 퀡퀗(8)
+        lobjOCI.퀵 = CStr(Global.큕.퀭.쿾큯.UserId)
+        lobjOCI.퀭 = 퀡퀗(14)
+        lobjOCI.쿼 = 퀡퀗(15)
+        lobjOCI.큨 = 퀡퀗(18)
+        lobjOCI.큜 = 퀡퀗(19)
         Return lobjOCI
     End Function
 

@@ -325,7 +325,7 @@ Partial Public Class frmUserSettings
             frmHomeContainer.tlbrMain.Visible = Not TradeTickerSettings.ShowTradeTicker
             frmHomeContainer.Panel1.Visible = TradeTickerSettings.ShowTradeTicker
 
-            MultiLegMW.MultiLegMW.ShowSymbolColor = chkMWSymbolColor.Checked
+            MultiLegMW.MWRef.ShowSymbolColor = chkMWSymbolColor.Checked
 
             ' A failure updating the market watch must not stop the saves below.
             Try

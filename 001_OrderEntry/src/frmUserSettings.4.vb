@@ -312,7 +312,7 @@ Partial Class frmUserSettings
         AddHandler cmdBuyColor.Click, AddressOf cmdColorChanged
         AddHandler cmdSellColor.Click, AddressOf cmdColorChanged
 
-        chkShowColorForSymbolInMw.Checked = MultiLegMW.MultiLegMW.ShowSymbolColor
+        chkShowColorForSymbolInMw.Checked = MultiLegMW.MWRef.ShowSymbolColor
 
         ' When a default header font is set, it overwrites the saved market watch header font
         ' globally before parsing.

@@ -1,11 +1,30 @@
 Namespace 큕
 ''' <summary>
-''' The member of this module that the profile screen reads and no file declares.
+''' The members of this module that the profile and bank transactions screens read and no file
+''' declares: flags and names of the session (nothing of the session sets them, so they keep their
+''' defaults), the remarks kept for the order book's messages, and the cache fields of a list's
+''' request.
 ''' </summary>
 Partial Friend Module 퀭
 
-    ''' <summary>Whether the user screens show the profile of a user; nothing of the session sets it.</summary>
+    ''' <summary>Whether the user screens show the profile of a user.</summary>
     Public 퀚퀛 As Boolean
+    ''' <summary>Whether a list's request is looked up in the request cache before it is sent.</summary>
+    Public 퀿퀚 As Boolean
+    ''' <summary>The login prefix and name of the session's administrator, compared with the login id.</summary>
+    Public 퀔큈 As String = String.Empty
+    Public 퀔큘 As String = String.Empty
+    ''' <summary>The remarks of the orders that the order book's messages carry.</summary>
+    Public 퀚큑 As New List(Of String)
+
+    Partial Public Class ep
+        Public Property 큃() As String
+        Public Property 퀵() As String
+        Public Property 퀭() As String
+        Public Property 쿼() As String
+        Public Property 큨() As String
+        Public Property 큜() As String
+    End Class
 
 End Module
 End Namespace

@@ -194,7 +194,7 @@ Partial Public Class frmListBankTransactions
             ' request leads to one call.
             RemoveHandler ResendTransEvent, AddressOf Global.큕.퀭.퀚쿿.ResendBankTrans
             AddHandler ResendTransEvent, AddressOf Global.큕.퀭.퀚쿿.ResendBankTrans
-            큠()
+            InitStatusBar()
 
             lobjAppSettingsReader = New System.Configuration.AppSettingsReader()
             ' Each setting is read in its own Try because AppSettingsReader.GetValue throws when a

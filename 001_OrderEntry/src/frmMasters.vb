@@ -547,7 +547,7 @@ Public Class frmMasters
                 mfrmUserMarginDetail.FormBorderStyle = FormBorderStyle.None
                 mfrmUserMarginDetail.SetMultiFrmOnwer = Me
                 mfrmUserMarginDetail.WindowState = FormWindowState.Maximized
-                mfrmUserMarginDetail.Panel1.Height = 100
+                mfrmUserMarginDetail.pnlDepositDetails.Height = 100
                 mfrmUserMarginDetail.AutoScroll = True
                 mfrmUserMarginDetail.pnlSearch.Visible = False
                 mfrmUserMarginDetail.KeyPreview = True

@@ -59,11 +59,11 @@ Partial Public Class frmProfile
 
         Me.btnGetProfileDetails.Enabled = False
         EnableTabPages(False)
-        ' The form starts with nothing loaded: tabs disabled and, of these buttons, only btnAddProfile
+        ' The form starts with nothing loaded: tabs disabled and, of these buttons, only btnFindProfiles
         ' enabled.
-        Me.btnAddProfile.Enabled = True
+        Me.btnFindProfiles.Enabled = True
         Me.btnSaveProfile.Enabled = False
-        Me.btnFindProfiles.Enabled = False
+        Me.btnAddProfile.Enabled = False
         Me.btnCancelProfile.Enabled = False
         Me.txtPFName.Enabled = False
         Me.txtPFDescription.Enabled = False
@@ -314,7 +314,7 @@ Partial Public Class frmProfile
         Me.큊퀥 = Nothing
 
         Me.btnSaveProfile.Enabled = True
-        Me.btnFindProfiles.Enabled = True
+        Me.btnAddProfile.Enabled = True
         Me.btnCancelProfile.Enabled = True
 
         Me.Cursor = Cursors.Default
@@ -335,8 +335,8 @@ Partial Public Class frmProfile
         Me.큊퀨 = String.Empty
 
         Me.btnSaveProfile.Enabled = True
-        Me.btnFindProfiles.Enabled = False
         Me.btnAddProfile.Enabled = False
+        Me.btnFindProfiles.Enabled = False
         Me.btnDeleteProfile.Enabled = False
         Me.btnGetProfileDetails.Enabled = False
 
@@ -472,14 +472,14 @@ Partial Public Class frmProfile
                 EnableTabPages(True)
                 Me.큊퀥 = Nothing
 
-                Me.btnAddProfile.Enabled = True
                 Me.btnFindProfiles.Enabled = True
+                Me.btnAddProfile.Enabled = True
 
             Else
 
                 MyMessage.Show(Me.큊퀥.getField(0, 1), Global.큕.퀭.쿾퀳, Me.Text, CustomDialogIcons.Information)
-                Me.btnAddProfile.Enabled = False
                 Me.btnFindProfiles.Enabled = False
+                Me.btnAddProfile.Enabled = False
 
             End If
 
@@ -551,7 +551,7 @@ Partial Public Class frmProfile
 
             If Me.lstProfiles.Items.Count > 0 Then
 
-                Me.btnFindProfiles.Enabled = True
+                Me.btnAddProfile.Enabled = True
 
             End If
 
@@ -581,9 +581,9 @@ Partial Public Class frmProfile
         Me.txtPFName.Enabled = False
         Me.txtPFDescription.Enabled = False
 
-        Me.btnAddProfile.Enabled = True
-        Me.btnGetProfileDetails.Enabled = True
         Me.btnFindProfiles.Enabled = True
+        Me.btnGetProfileDetails.Enabled = True
+        Me.btnAddProfile.Enabled = True
         Me.btnDeleteProfile.Enabled = True
 
         EnableTabPages(False)

@@ -85,7 +85,7 @@ Partial Class BuySellCashControl
 
     Friend ReadOnly Property cmbExchange As GUI.cmpCombobox
         Get
-            Return cboExchange
+            Return ddlExchange
         End Get
     End Property
 
@@ -178,7 +178,7 @@ Partial Class BuySellCashControl
 
     Friend ReadOnly Property cmbxExchange As GUI.cmpCombobox
         Get
-            Return cboExchange
+            Return ddlExchange
         End Get
     End Property
 
@@ -188,7 +188,7 @@ Partial Class BuySellCashControl
         End Get
     End Property
 
-    Friend Sub cmpButton_Enter(ByVal sender As Object, ByVal e As EventArgs)
+    Friend Sub cmpButton_Enter(ByVal pstrMessage As String, ByVal pstrBuySellIndicator As String)
     End Sub
 
     Friend Const COMMON_FE_ASPX As String = "COMMON_FE_ASPX"
@@ -197,7 +197,7 @@ Partial Class BuySellCashControl
 
     Friend WithEvents CompName As New GUI.cmpTextbox
 
-    Friend Const ControlsDecisionTaken As String = "ControlsDecisionTaken"
+    Friend Event ControlsDecisionTaken(ByVal blnEnabledFlag As Boolean)
 
     Friend CP_CODE_AREA As String = String.Empty
 
@@ -277,33 +277,40 @@ Partial Class BuySellCashControl
         Return Nothing
     End Function
 
-    Friend Function GetExchangeId(Optional ByVal p1 As Object = Nothing) As Object
-        Return Nothing
+    ''' <summary>The id of an exchange from its name.</summary>
+    Friend Shared Function GetExchangeId(ByVal pstrExchange As String) As String
+        Return Utilities.UtilitiesHelper.UtilityEMS.GetInstance.GetExchangeId(pstrExchange)
     End Function
 
-    Friend Function GetLongExpiryDateForScript(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing) As Object
-        Return Nothing
+    ''' <summary>A contract's expiry date as the number that the exchange messages carry.</summary>
+    Friend Shared Function GetLongExpiryDateForScript(ByVal pintExchangeId As Integer, ByVal pstrExpiryDate As String, ByVal pintMarketId As Integer) As Long
+        Return Utilities.UtilitiesHelper.UtilityScript.GetInstance.GetLongExpiryDateForScript(pintExchangeId, pstrExpiryDate, pintMarketId)
     End Function
 
-    Friend Function GetMarketId(Optional ByVal p1 As Object = Nothing) As Object
-        Return Nothing
+    ''' <summary>The id of a market from its name.</summary>
+    Friend Shared Function GetMarketId(ByVal pstrMarket As String) As String
+        Return Utilities.UtilitiesHelper.UtilityEMS.GetInstance.GetMarketId(pstrMarket)
     End Function
 
-    Friend Function GetPaddedString(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing) As Object
-        Return Nothing
+    ''' <summary>A field of a fixed-width order message: the value, filled with spaces to the width.</summary>
+    Friend Shared Function GetPaddedString(ByVal pobjValue As Object, ByVal pintWidth As Integer) As String
+        Return CStr(pobjValue).PadRight(pintWidth)
     End Function
 
-    Friend Function GetSegmentId(Optional ByVal p1 As Object = Nothing) As Object
-        Return Nothing
+    ''' <summary>The id of a segment from its name.</summary>
+    Friend Shared Function GetSegmentId(ByVal pstrSegment As String) As String
+        Return Utilities.UtilitiesHelper.UtilityEMS.GetInstance.GetSegmentId(pstrSegment)
     End Function
 
     Friend Sub GetTimeAndSalesData()
     End Sub
 
-    Friend NotInheritable Class GetTxtBackOfficeId
-        Public Const SetTxtBackOfficeId As String = "SetTxtBackOfficeId"
-        Public Const SubUserDetail As String = "SubUserDetail"
-    End Class
+    ''' <summary>The back-office id box of the control.</summary>
+    Friend ReadOnly Property GetTxtBackOfficeId As LoginBackOfficeIdControl.BackOffice
+        Get
+            Return ctlBackOfficeId
+        End Get
+    End Property
 
     Friend GLOBAL_BUSINESS_LOGIC As Object
 
@@ -425,7 +432,7 @@ Partial Class BuySellCashControl
 
     Friend Const ORDER_ENTRY_PRICE As String = "ORDER_ENTRY_PRICE"
 
-    Friend Const OrderDecisionTaken As String = "OrderDecisionTaken"
+    Friend Event OrderDecisionTaken(ByVal blnEnabledFlag As Boolean)
 
     Friend Const OrderEntry_UsingTreeDropDown As String = "OrderEntry_UsingTreeDropDown"
 
@@ -458,9 +465,12 @@ Partial Class BuySellCashControl
 
     Friend Const SEGMENT_ID As String = "SEGMENT_ID"
 
-    Friend NotInheritable Class SessionUser
-        Public Shared LoginDetails As Object
-    End Class
+    ''' <summary>The signed-in user.</summary>
+    Friend ReadOnly Property SessionUser As Utilities.BusinessLogic
+        Get
+            Return mobjBusinessLogic
+        End Get
+    End Property
 
     Friend Sub SetControlTags()
     End Sub
@@ -478,7 +488,13 @@ Partial Class BuySellCashControl
 
     Friend strNULL As String = String.Empty
 
-    Friend SystemSettings As Object
+    ''' <summary>The screens' font settings.</summary>
+    Friend NotInheritable Class SystemSettings
+        ''' <summary>The family of the screens' default font.</summary>
+        Public Shared Function GetDefaultFont() As String
+            Return Utilities.ScreensConstants.DefaultFontFamilyName
+        End Function
+    End Class
 
     Friend Const TERM_CPCodeArea As String = "TERM_CPCodeArea"
 
@@ -618,6 +634,37 @@ Partial Class BuySellCashControl
     Friend Function 큲() As Object
         Return Nothing
     End Function
+
+    ''' <summary>The exchange list of the control.</summary>
+    Friend ReadOnly Property Exchange As GUI.cmpCombobox
+        Get
+            Return ddlExchange
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' The program's shared state as the order check reads it: the broadcast quotes, the signed-in
+    ''' user, the scrip tables, and whether orders go through the back office.
+    ''' </summary>
+    Private NotInheritable Class g
+        Public Shared ReadOnly Property GObjMarketData As MarketQuotes
+            Get
+                Return MarketQuotes.Instance
+            End Get
+        End Property
+        Public Shared ReadOnly Property GUser As Utilities.UtilitiesHelper.UtilityLoginDetails
+            Get
+                Return Utilities.UtilitiesHelper.UtilityLoginDetails.GETInstance
+            End Get
+        End Property
+        Public Shared ReadOnly Property GScriptDetails As Utilities.UtilitiesHelper.UtilityScript
+            Get
+                Return Utilities.UtilitiesHelper.UtilityScript.GetInstance
+            End Get
+        End Property
+        Public Shared CallbackConnection As Boolean
+        Public Shared IsConnectToBackOffice As Boolean
+    End Class
 
 End Class
 

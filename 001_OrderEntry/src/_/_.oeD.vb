@@ -2,8 +2,7 @@ Namespace 큕
 ''' <summary>
 ''' The members of this module that the profile and bank transactions screens read and no file
 ''' declares: flags and names of the session (nothing of the session sets them, so they keep their
-''' defaults), the remarks kept for the order book's messages, and the cache fields of a list's
-''' request.
+''' defaults), and the remarks kept for the order book's messages.
 ''' </summary>
 Partial Friend Module 퀭
 
@@ -16,15 +15,6 @@ Partial Friend Module 퀭
     Public 퀔큘 As String = String.Empty
     ''' <summary>The remarks of the orders that the order book's messages carry.</summary>
     Public 퀚큑 As New List(Of String)
-
-    Partial Public Class ep
-        Public Property 큃() As String
-        Public Property 퀵() As String
-        Public Property 퀭() As String
-        Public Property 쿼() As String
-        Public Property 큨() As String
-        Public Property 큜() As String
-    End Class
 
 End Module
 End Namespace

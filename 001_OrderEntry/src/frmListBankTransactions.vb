@@ -226,20 +226,20 @@ Partial Public Class frmListBankTransactions
             Catch ex As Exception
                 Logger.WriteLog(a.fn.퀝퀸() + ex.Message)
             End Try
-            ' A missing or invalid setting falls back to 큕(False).
+            ' A missing or invalid setting falls back to showCombinedBook(False).
             Try
                 If CType(lobjAppSettingsReader.GetValue(a.fn.퀝큍(), GetType(System.Boolean)), System.Boolean) Then
-                    큕(True)
+                    showCombinedBook(True)
                 Else
-                    큕(False)
+                    showCombinedBook(False)
                 End If
             Catch ex As Exception
-                큕(False)
+                showCombinedBook(False)
                 Logger.WriteLog(a.fn.퀝퀶() + ex.Message)
             End Try
             lobjAppSettingsReader = Nothing
             퀡큟 = True
-            퀔()
+            SetVllaueTocntrlSearchParams()
             If Not Global.큕.퀭.퀔퀃 Then Global.큕.퀭.큕(dockmanger, 퀡퀶)
 
         Catch ex As Exception
@@ -334,12 +334,12 @@ Partial Public Class frmListBankTransactions
                         ' With status 5 and an order number given, nothing is fetched in this
                         ' branch.
                         If CDbl(mStrStatus(lintStatusIndex, 0)) <> 5 OrElse pstrOrdNum.Trim.Length <= 0 Then
-                            ' 퀫 is skipped only for calls that did not come from the controls and
+                            ' FillInSearchParams is skipped only for calls that did not come from the controls and
                             ' carry neither an order nor a trade number. The fetch below runs
                             ' either way.
                             If pblnGetValuesFromControl = False AndAlso pstrOrdNum.Length <= 0 AndAlso pstrTrdNum.Length <= 0 Then
                             Else
-                                퀫(pstrOrdNum, pstrUsId, pstrExch, pstrToken, a.fn.퀈())
+                                FillInSearchParams(pstrOrdNum, pstrUsId, pstrExch, pstrToken, a.fn.퀈())
                             End If
                             ' When 퀿퀚 is set, the cache lookup is tried first. The server request
                             ' is sent only if 큕 returns False for it.
@@ -425,7 +425,7 @@ Partial Public Class frmListBankTransactions
                     End If
                 End If
                 If pblnClearOrderList = True Then
-                    퀫(a.fn.퀈(), a.fn.퀈(), a.fn.퀈(), a.fn.퀈(), a.fn.퀈())
+                    FillInSearchParams(a.fn.퀈(), a.fn.퀈(), a.fn.퀈(), a.fn.퀈(), a.fn.퀈())
                 End If
                 Dim blnrecEvent As Boolean = True
                 ' A numeric order number of 0 or less skips the order part. An empty string is not
@@ -499,14 +499,14 @@ Partial Public Class frmListBankTransactions
                             End If
                         Else
 
-                            퀟()
+                            SetLabelsWithoutValues()
 
                             Me.lvBankTrans.SetMessageForOrderBook(lstrCurrentRecord, Global.큕.퀭.퀚큑, 퀡큥)
                             ' Column indexes are re-read after the new book is set, so they refer
                             ' to the columns it carries.
                             SetColumnIndexes()
 
-                            퀘(CType(Nothing, RecordSplitter.RecordHelper))
+                            showTotalQuantities(CType(Nothing, RecordSplitter.RecordHelper))
                         End If
                     Else
                         Me.RefreshGrid(lstrCurrentRecord, pstrOrdNum, pobjRecordHelper.getField(0, 1), pobjRecordHelper)
@@ -521,7 +521,7 @@ Partial Public Class frmListBankTransactions
                     End If
                 End If
                 If pblnClearOrderList = True Then
-                    퀫(a.fn.퀈(), a.fn.퀈(), a.fn.퀈(), a.fn.퀈(), a.fn.퀈())
+                    FillInSearchParams(a.fn.퀈(), a.fn.퀈(), a.fn.퀈(), a.fn.퀈(), a.fn.퀈())
                 End If
                 ' AndAlso binds tighter than OrElse, so this reads (helper given AndAlso no trade
                 ' number) OrElse (trade number numeric and at most 0). With no helper and an empty
@@ -545,10 +545,10 @@ Partial Public Class frmListBankTransactions
                 End If
 
             Catch ex As Exception
-                ' Errors are only logged; 퀈(True) below still runs.
+                ' Errors are only logged; EnableDisableUI(True) below still runs.
                 Logger.WriteLog(a.fn.퀝퀢() + ex.Message)
             End Try
-            퀈(True)
+            EnableDisableUI(True)
             Logger.WriteLog(a.fn.퀝퀊() + pstrOrdNum.ToString())
         End SyncLock
     End Sub
@@ -653,7 +653,7 @@ Partial Public Class frmListBankTransactions
                         퀡큏 = CDec(lobjTotalsRecord.getFieldByName(5, a.fn.퀐퀶(), 1))
                     End If
                     lvTrades.SetMessage(CompleteRecord)
-                    퀈(CType(Nothing, RecordSplitter.RecordHelper))
+                    showTotalQuantitiesForLocalBook(CType(Nothing, RecordSplitter.RecordHelper))
                 Else
                     ' Record 5 carries the new row. An empty first field means nothing is inserted
                     ' and totals stay as they are.

@@ -3,6 +3,11 @@
 ''' </summary>
 Partial Public Class frmAddEditUserBankDetails
 
+    ''' <summary>The screen is built from its designer's layout when it is made.</summary>
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
     ''' <summary>The initial value of the screen's id and boxes: empty.</summary>
     Friend Const INIT As String = ""
 

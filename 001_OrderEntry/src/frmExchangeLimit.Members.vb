@@ -3,6 +3,11 @@
 ''' </summary>
 Partial Public Class frmExchangeLimit
 
+    ''' <summary>The screen is built from its designer's layout when it is made.</summary>
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
     Friend Const CLIENT_MEMBER_TYPE As String = "CLIENT_MEMBER_TYPE"
 
     Friend Const CLIENT_ROLE As String = "CLIENT_ROLE"

@@ -3,6 +3,15 @@
 ''' </summary>
 Partial Public Class frmListBankTransactions
 
+    ''' <summary>
+    ''' The screen is built from its designer's layout when it is made, and its load (the lists,
+    ''' the status strip, the settings and the search parameters) joined.
+    ''' </summary>
+    Public Sub New()
+        InitializeComponent()
+        AddHandler MyBase.Load, AddressOf frmListTransactions_Load
+    End Sub
+
     Friend Shared Sub CalculateTotalAmount(ByVal ParamArray args() As Object)
     End Sub
 

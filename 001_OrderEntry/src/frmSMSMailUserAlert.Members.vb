@@ -3,6 +3,11 @@
 ''' </summary>
 Partial Public Class frmSMSMailUserAlert
 
+    ''' <summary>The screen is built from its designer's layout when it is made.</summary>
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
     Friend Shared LanguageTranslation As Object
 
     ''' <summary>The session's details as the screen reads them: its login and the title of its messages.</summary>

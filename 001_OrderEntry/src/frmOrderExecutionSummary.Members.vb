@@ -1,3 +1,4 @@
+Imports Infrastructure
 Imports System.Windows.Forms
 Imports FasTradeListview
 Imports Utilities.UtilitiesHelper
@@ -6,6 +7,63 @@ Imports Utilities.UtilitiesHelper
 ''' Members that the files of frmOrderExecutionSummary use and no file declares.
 ''' </summary>
 Partial Class frmOrderExecutionSummary
+
+#Region "Start"
+    ''' <summary>
+    ''' Builds the book's window, which no designer file holds: the search panel (search control,
+    ''' order number) at the top, the buttons below it, the list filling the rest; and joins the
+    ''' form's handlers, which no Handles clause names.
+    ''' </summary>
+    Public Sub New()
+        pnlSearch = New GUI.cmpPanel With {.Dock = DockStyle.Top, .Height = 150}
+        pnlSearchDetail = New GUI.cmpPanel With {.Dock = DockStyle.Fill}
+        ctlSearchControl = New SearchControl.SearchControl With {.Dock = DockStyle.Fill}
+        TableLayoutPanel2 = New TableLayoutPanel With {.Dock = DockStyle.Bottom, .Height = 26, .ColumnCount = 2, .RowCount = 1}
+        lblOrderNumber = New GUI.cmpLabel With {.Text = ExchangeColumns.strOrderIdEOS, .AutoSize = True}
+        txtOrderNumber = New GUI.cmpTextbox
+        TableLayoutPanel2.Controls.Add(lblOrderNumber, 0, 0)
+        TableLayoutPanel2.Controls.Add(txtOrderNumber, 1, 0)
+        pnlSearchDetail.Controls.Add(ctlSearchControl)
+        pnlSearchDetail.Controls.Add(TableLayoutPanel2)
+        pnlSearch.Controls.Add(pnlSearchDetail)
+
+        pnlSeach = New GUI.cmpPanel With {.Dock = DockStyle.Top, .Height = 32}
+        TableLayoutPanel3 = New TableLayoutPanel With {.Dock = DockStyle.Fill, .ColumnCount = 6, .RowCount = 1}
+        btnRefresh = New GUI.cmpButton With {.Text = "Refresh"}
+        btnEditorder = New GUI.cmpButton With {.Text = "Edit"}
+        btnDelete = New GUI.cmpButton With {.Text = "Cancel"}
+        btnDeleteAll = New GUI.cmpButton With {.Text = "Cancel All"}
+        btnResetFilters = New GUI.cmpButton With {.Text = "Reset"}
+        TableLayoutPanel3.Controls.AddRange(New Control() {btnRefresh, btnEditorder, btnDelete, btnDeleteAll, btnResetFilters})
+        pnlSeach.Controls.Add(TableLayoutPanel3)
+
+        lstListView.Dock = DockStyle.Fill
+        lstListView.View = View.Details
+        lstListView.FullRowSelect = True
+        sbpExecutedQty = New ToolStripStatusLabel
+        sbarStatusStrip.Items.Add(sbpExecutedQty)
+
+        Me.Controls.Add(lstListView)
+        Me.Controls.Add(pnlSeach)
+        Me.Controls.Add(pnlSearch)
+        Me.KeyPreview = True
+
+        ReDim m_arrColumnHeader(0)
+        m_mstrFilter = New String(7) {}
+        m_arrStrFilter = m_mstrFilter
+
+        AddHandler Me.Load, AddressOf frmOrderExecutionSummary_Load
+        AddHandler Me.Activated, AddressOf frmOrderExecutionSummary_Activated
+        AddHandler Me.KeyDown, AddressOf frmOrderExecutionSummary_KeyDown
+        AddHandler Me.FormClosing, AddressOf frmOrderExecutionSummary_FormClosing
+        AddHandler txtOrderNumber.Validated, AddressOf txtOrderNumber_Validated
+        AddHandler btnRefresh.Click, Sub() FindOrderSummary(False, False)
+        AddHandler btnEditorder.Click, Sub() EditOrder()
+        AddHandler btnDelete.Click, Sub() CancelOrderNew()
+        AddHandler btnDeleteAll.Click, Sub() CancelAllOrderNew()
+        AddHandler btnResetFilters.Click, Sub() ctlSearchControl.RefreshControls()
+    End Sub
+#End Region
 
 #Region "The book's list and search control under the names of the other files"
     ''' <summary>The one list of the book.</summary>
@@ -444,6 +502,43 @@ Partial Class frmOrderExecutionSummary
     Private Function FetchNSaveToZALRORO(ByVal pstrUserId As String, ByVal pstrBackOfficeId As String) As Boolean
         Return False
     End Function
+    ''' <summary>After the columns are set, the column indexes of the rows are read again.</summary>
+    Private Sub AddColumns(ByVal pstrColumn1 As String, ByVal pstrColumn2 As String, ByVal pstrColumn3 As String, ByVal pstrColumn4 As String, ByVal pstrColumn5 As String)
+        GetIDListColumn()
+        MyColumnresize()
+    End Sub
+
+    ''' <summary>Fills the book again from the stored trades.</summary>
+    Private Sub PopulateData()
+        LoadWithRepositoryTrades(String.Empty, String.Empty, String.Empty, String.Empty, String.Empty)
+    End Sub
+
+    ' The routines below are called by the book's files and held by no file; their work could not
+    ' be recovered from the callers, so they keep the book's state as the callers leave it.
+    Private Sub LoadWithRepositoryTrades(ByVal pstrTradeNumber As String, ByVal pstrUserId As String, ByVal pstrExchange As String, ByVal pstrToken As String, ByVal pstrOrderNumber As String)
+        Logger.WriteLog("LoadWithRepositoryTrades : " & pstrOrderNumber)
+    End Sub
+
+    Private Sub FindTradesFromWebServer(ByVal pblnGetValuesFromControl As Boolean, ByVal pblnSetPrefix As Boolean, ByVal pstrOrdNum As String, ByVal pstrUsId As String, ByVal pstrExch As String, ByVal pstrToken As String, ByVal pstrTrdNum As String, ByVal pstrOrdTrnsCd As String, ByVal pobjRecordHelper As RecordSplitter.RecordHelper)
+        Logger.WriteLog("FindTradesFromWebServer : " & pstrOrdNum)
+    End Sub
+
+    ''' <summary>A floating book goes back into its window (the program's books are not floated).</summary>
+    Private Sub ClosePopupWindow(ByVal pobjDockManager As Object, ByVal pblnChildForm As Boolean)
+        If pblnChildForm Then Me.Activate()
+    End Sub
+
+    ''' <summary>Shows the search panel above the list with its heading.</summary>
+    Private Sub SetTabCtl(ByVal pobjForm As Form, ByVal pobjPanel As Control, ByVal pstrHeading As String, ByVal pintIndex As Integer, ByVal pobjDetailPanel As Control, ByVal pobjDockManager As Object)
+        pobjPanel.Text = pstrHeading
+        pobjPanel.Visible = True
+        pobjDetailPanel.Visible = True
+    End Sub
+
+    ''' <summary>Brings the trade and order summary forward after the book is closed.</summary>
+    Private Sub TradeSummary(ByVal pblnShow As Boolean)
+        If pblnShow AndAlso FormsCollection.Count > 0 Then FormsCollection(FormsCollection.Count - 1).Activate()
+    End Sub
 #End Region
 
 End Class

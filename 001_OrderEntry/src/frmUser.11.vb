@@ -478,6 +478,10 @@ Public Partial Class frmUser
     ''' Blank boxes receive strClearText. When strClearText equals fn.Zero, every text box is set to
     ''' fn.Zero.
     ''' </summary>
+    ''' <summary>Empties every text box of the controls (each is set to the screen's empty value).</summary>
+    Private Shared Sub ClearText(ByRef controls As Control.ControlCollection)
+        ClearText(controls, fn.Zero)
+    End Sub
     Private Shared Sub ClearText(ByRef controls As Control.ControlCollection, ByVal strClearText As String)
         For Each ctrl As Control In controls
             If ctrl.GetType().ToString = General.TYPE_TEXT_BOX Then

@@ -194,7 +194,7 @@ Partial Public Class frmListBankTransactions
             ' request leads to one call.
             RemoveHandler ResendTransEvent, AddressOf Global.큕.퀭.퀚쿿.ResendBankTrans
             AddHandler ResendTransEvent, AddressOf Global.큕.퀭.퀚쿿.ResendBankTrans
-            큠()
+            InitStatusBar()
 
             lobjAppSettingsReader = New System.Configuration.AppSettingsReader()
             ' Each setting is read in its own Try because AppSettingsReader.GetValue throws when a
@@ -226,20 +226,20 @@ Partial Public Class frmListBankTransactions
             Catch ex As Exception
                 Logger.WriteLog(a.fn.퀝퀸() + ex.Message)
             End Try
-            ' A missing or invalid setting falls back to 큕(False).
+            ' A missing or invalid setting falls back to showCombinedBook(False).
             Try
                 If CType(lobjAppSettingsReader.GetValue(a.fn.퀝큍(), GetType(System.Boolean)), System.Boolean) Then
-                    큕(True)
+                    showCombinedBook(True)
                 Else
-                    큕(False)
+                    showCombinedBook(False)
                 End If
             Catch ex As Exception
-                큕(False)
+                showCombinedBook(False)
                 Logger.WriteLog(a.fn.퀝퀶() + ex.Message)
             End Try
             lobjAppSettingsReader = Nothing
             퀡큟 = True
-            퀔()
+            SetVllaueTocntrlSearchParams()
             If Not Global.큕.퀭.퀔퀃 Then Global.큕.퀭.큕(dockmanger, 퀡퀶)
 
         Catch ex As Exception
@@ -334,22 +334,22 @@ Partial Public Class frmListBankTransactions
                         ' With status 5 and an order number given, nothing is fetched in this
                         ' branch.
                         If CDbl(mStrStatus(lintStatusIndex, 0)) <> 5 OrElse pstrOrdNum.Trim.Length <= 0 Then
-                            ' 퀫 is skipped only for calls that did not come from the controls and
+                            ' FillInSearchParams is skipped only for calls that did not come from the controls and
                             ' carry neither an order nor a trade number. The fetch below runs
                             ' either way.
                             If pblnGetValuesFromControl = False AndAlso pstrOrdNum.Length <= 0 AndAlso pstrTrdNum.Length <= 0 Then
                             Else
-                                퀫(pstrOrdNum, pstrUsId, pstrExch, pstrToken, a.fn.퀈())
+                                FillInSearchParams(pstrOrdNum, pstrUsId, pstrExch, pstrToken, a.fn.퀈())
                             End If
                             ' When 퀿퀚 is set, the cache lookup is tried first. The server request
                             ' is sent only if 큕 returns False for it.
                             If Global.큕.퀭.퀿퀚 Then
                                 Dim lobjOCI As Global.큕.퀭.ep = BuildCacheInfo()
                                 If Not Global.큕.퀭.큕(lobjOCI) Then
-                                    큕(Constants.BankTrans.URL_LIST_BANK_TRANSACTIONS, 퀡퀛, 퀡퀗, False, a.fn.퀈(), pstrOrdNum)
+                                    SendRequest(Constants.BankTrans.URL_LIST_BANK_TRANSACTIONS, 퀡퀛, 퀡퀗, False, a.fn.퀈(), pstrOrdNum)
                                 End If
                             Else   'Else part added for Integration Option in Windows 
-                                큕(Constants.BankTrans.URL_LIST_BANK_TRANSACTIONS, 퀡퀛, 퀡퀗, False, a.fn.퀈(), pstrOrdNum)
+                                SendRequest(Constants.BankTrans.URL_LIST_BANK_TRANSACTIONS, 퀡퀛, 퀡퀗, False, a.fn.퀈(), pstrOrdNum)
                             End If
                         End If
                     Else
@@ -382,19 +382,19 @@ Partial Public Class frmListBankTransactions
 
     Private Function BuildCacheInfo() As Global.큕.퀭.ep
         Dim lobjOCI As New Global.큕.퀭.ep
-        lobjOCI.큕(Constants.ScreenConstants.SCREEN_LIST_ORDER)
+        lobjOCI.큕 = Constants.ScreenConstants.SCREEN_LIST_ORDER
         ' 퀡퀗 must hold at least 20 elements. A shorter or missing array throws here, and since
         ' ListPayments has no Try, the exception reaches its caller.
-        lobjOCI.퀫(퀡퀗(0))
-        lobjOCI.퀈(퀡퀗(1))
-        lobjOCI.퀀(퀡퀗(2))
-        lobjOCI.퀘(퀡퀗(3))
-        lobjOCI.큃(퀡퀗(8))
-        lobjOCI.퀵(CStr(Global.큕.퀭.쿾큯.UserId))
-        lobjOCI.퀭(퀡퀗(14))
-        lobjOCI.쿼(퀡퀗(15))
-        lobjOCI.큨(퀡퀗(18))
-        lobjOCI.큜(퀡퀗(19))
+        lobjOCI.퀫 = 퀡퀗(0)
+        lobjOCI.퀈 = 퀡퀗(1)
+        lobjOCI.퀀 = 퀡퀗(2)
+        lobjOCI.퀘 = 퀡퀗(3)
+        lobjOCI.큃 = 퀡퀗(8)
+        lobjOCI.퀵 = CStr(Global.큕.퀭.쿾큯.UserId)
+        lobjOCI.퀭 = 퀡퀗(14)
+        lobjOCI.쿼 = 퀡퀗(15)
+        lobjOCI.큨 = 퀡퀗(18)
+        lobjOCI.큜 = 퀡퀗(19)
         Return lobjOCI
     End Function
 
@@ -420,12 +420,12 @@ Partial Public Class frmListBankTransactions
                     ' attached only once.
                     If 퀡퀖 Is Nothing Then
                         퀡퀖 = New LocalDb.ScreenSQL(Global.큕.퀭.쿾큯.UserId, Constants.ScreenConstants.SCREEN_LIST_ORDER, Global.큕.퀭.퀚퀚, Global.큕.퀭.퀚퀦)
-                        AddHandler 퀡퀖.GetDatabaseConnection, AddressOf Me.큕
+                        AddHandler 퀡퀖.GetDatabaseConnection, AddressOf Me.GetLocalDbReference
                         퀡퀖.NameLocationMap = 퀡퀱 'Note: At the time of initializing we need to sent NameLocationMap for both the cases. If Security has same Location , then ImportBook for Security can by pass
                     End If
                 End If
                 If pblnClearOrderList = True Then
-                    퀫(a.fn.퀈(), a.fn.퀈(), a.fn.퀈(), a.fn.퀈(), a.fn.퀈())
+                    FillInSearchParams(a.fn.퀈(), a.fn.퀈(), a.fn.퀈(), a.fn.퀈(), a.fn.퀈())
                 End If
                 Dim blnrecEvent As Boolean = True
                 ' A numeric order number of 0 or less skips the order part. An empty string is not
@@ -471,7 +471,7 @@ Partial Public Class frmListBankTransactions
                         ' reloads the whole book.
                         If pstrOrdNum.Length > 0 Then
                             If pstrOrdTrnsCd = Constants.StockConstants.ORDER_CANCELLATION_CONFIRMATION Then
-                                큕(lstrCurrentRecord, pstrOrdNum, pstrOrdTrnsCd, Nothing)
+                                RefreshGrid(lstrCurrentRecord, pstrOrdNum, pstrOrdTrnsCd, Nothing)
                                 Try
                                     Logger.WriteLog(a.fn.퀝큏)
                                     ' 퀡큍 needs at least five elements. A shorter array is only
@@ -499,29 +499,29 @@ Partial Public Class frmListBankTransactions
                             End If
                         Else
 
-                            퀟()
+                            SetLabelsWithoutValues()
 
                             Me.lvBankTrans.SetMessageForOrderBook(lstrCurrentRecord, Global.큕.퀭.퀚큑, 퀡큥)
                             ' Column indexes are re-read after the new book is set, so they refer
                             ' to the columns it carries.
                             SetColumnIndexes()
 
-                            퀘(CType(Nothing, RecordSplitter.RecordHelper))
+                            showTotalQuantities(CType(Nothing, RecordSplitter.RecordHelper))
                         End If
                     Else
-                        Me.큕(lstrCurrentRecord, pstrOrdNum, pobjRecordHelper.getField(0, 1), pobjRecordHelper)
+                        Me.RefreshGrid(lstrCurrentRecord, pstrOrdNum, pobjRecordHelper.getField(0, 1), pobjRecordHelper)
                     End If
 
                 End If
                 If Global.큕.퀭.퀎퀍 OrElse Global.큕.퀭.퀎퀌 Then
                     If 퀡큋 Is Nothing Then
                         퀡큋 = New LocalDb.ScreenSQL(Global.큕.퀭.쿾큯.UserId, Constants.ScreenConstants.SCREEN_LIST_TRADES, Global.큕.퀭.퀚퀚, Global.큕.퀭.퀚퀦)
-                        AddHandler 퀡큋.GetDatabaseConnection, AddressOf 퀫
+                        AddHandler 퀡큋.GetDatabaseConnection, AddressOf OpenDefaultSettingsTable
                         퀡큋.NameLocationMap = 퀡퀄 'Note: At the time of initializing we need to sent NameLocationMap for both the cases. If Security has same Location , then ImportBook for Security can by pass
                     End If
                 End If
                 If pblnClearOrderList = True Then
-                    퀫(a.fn.퀈(), a.fn.퀈(), a.fn.퀈(), a.fn.퀈(), a.fn.퀈())
+                    FillInSearchParams(a.fn.퀈(), a.fn.퀈(), a.fn.퀈(), a.fn.퀈(), a.fn.퀈())
                 End If
                 ' AndAlso binds tighter than OrElse, so this reads (helper given AndAlso no trade
                 ' number) OrElse (trade number numeric and at most 0). With no helper and an empty
@@ -530,7 +530,7 @@ Partial Public Class frmListBankTransactions
                 Else
                     If Global.큕.퀭.퀎퀍 OrElse Global.큕.퀭.퀎퀌 Then
 
-                        lstrCurrentRecordZALRORO = Me.큕(pstrTrdNum, pstrUsId, pstrExch, pstrToken, pstrOrdNum)
+                        lstrCurrentRecordZALRORO = Me.GetWhereClauseForTrades(pstrTrdNum, pstrUsId, pstrExch, pstrToken, pstrOrdNum)
                         퀡큋.ProcessHeaderData(lstrCurrentRecordZALRORO, pobjRecordHelper)
                         lstrCurrentRecord = a.fn.퀈
                         lstrCurrentRecord = 퀡큋.FullData
@@ -545,10 +545,10 @@ Partial Public Class frmListBankTransactions
                 End If
 
             Catch ex As Exception
-                ' Errors are only logged; 퀈(True) below still runs.
+                ' Errors are only logged; EnableDisableUI(True) below still runs.
                 Logger.WriteLog(a.fn.퀝퀢() + ex.Message)
             End Try
-            퀈(True)
+            EnableDisableUI(True)
             Logger.WriteLog(a.fn.퀝퀊() + pstrOrdNum.ToString())
         End SyncLock
     End Sub
@@ -653,7 +653,7 @@ Partial Public Class frmListBankTransactions
                         퀡큏 = CDec(lobjTotalsRecord.getFieldByName(5, a.fn.퀐퀶(), 1))
                     End If
                     lvTrades.SetMessage(CompleteRecord)
-                    퀈(CType(Nothing, RecordSplitter.RecordHelper))
+                    showTotalQuantitiesForLocalBook(CType(Nothing, RecordSplitter.RecordHelper))
                 Else
                     ' Record 5 carries the new row. An empty first field means nothing is inserted
                     ' and totals stay as they are.

@@ -136,8 +136,12 @@ Partial Class frmOrderSlicing
         Return Nothing
     End Function
 
-    Friend Function GetPrice(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing) As Object
-        Return Nothing
+    ''' <summary>
+    ''' The price of a slice: GetQuantity, which returns the slice's price, under the name the
+    ''' slicing loops call it by.
+    ''' </summary>
+    Friend Function GetPrice(ByVal plngTotalCount As Long, ByVal pstrPrice As String) As Double
+        Return GetQuantity(plngTotalCount, pstrPrice)
     End Function
 
     Friend WithEvents hostProduct As New GUI.cmpTextbox
@@ -242,7 +246,14 @@ Partial Class frmOrderSlicing
         Return CDec(MarketQuotes.Instance.GetLTPFromHash(m_lngScriptCode, CInt(plngExchangeId), CInt(plngMarketId)))
     End Function
 
-    Friend RSplitterC13 As Object() = New Object(99) {}
+    ''' <summary>
+    ''' The slicing log's line for a slice: its number, or its number, quantity, time and price.
+    ''' The line's text is not in the tree: a placeholder made from its name, followed by the
+    ''' values it shows.
+    ''' </summary>
+    Friend Function RSplitterC13(ByVal ParamArray pobjValues() As Object) As String
+        Return NameOf(RSplitterC13) & " " & String.Join(" ", pobjValues)
+    End Function
 
     Friend Event ScriptCodeSelected(ByVal sender As Object, ByVal e As EventArgs)
 

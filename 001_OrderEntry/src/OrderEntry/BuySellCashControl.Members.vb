@@ -152,11 +152,10 @@ Partial Class BuySellCashControl
 
     Friend WithEvents cmbScripCodeZALVITRO As New GUI.cmpCombobox
 
-    Friend ReadOnly cmbSeries_Control As New GUI.cmpCombobox
-
-    Friend ReadOnly Property cmbSeries As GUI.cmpCombobox
+    ''' <summary>The series box of the designer, under the name the order code reads it by.</summary>
+    Friend ReadOnly Property cmbSeries As GUI.cmpTextbox
         Get
-            Return cmbSeries_Control
+            Return txtSeries
         End Get
     End Property
 
@@ -378,7 +377,7 @@ Partial Class BuySellCashControl
         End Get
     End Property
 
-    Friend ReadOnly Property m_cmbSeries As GUI.cmpCombobox
+    Friend ReadOnly Property m_cmbSeries As GUI.cmpTextbox
         Get
             Return cmbSeries
         End Get

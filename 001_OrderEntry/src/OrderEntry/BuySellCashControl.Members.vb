@@ -391,7 +391,8 @@ Partial Class BuySellCashControl
 
     Friend m_objMDIParentWindowsForm As Object
 
-    Friend WithEvents m_objMultiLeg As New GUI.cmpTextbox
+    ''' <summary>The multi-leg order window (WPF) that gets the focus back after an order.</summary>
+    Friend m_objMultiLeg As System.Windows.Window
 
     Friend m_objScripMaster As Object
 

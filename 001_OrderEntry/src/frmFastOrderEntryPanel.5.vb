@@ -20,7 +20,7 @@ Partial Public Class frmFastOrderEntryPanel
     ''' the field at fault. A warning the user answers No to also returns False, but it leaves
     ''' pstrError unchanged.
     ''' </summary>
-    Public Function ValidateOrderCash(ByRef pstrError As String, Optional ByRef pintPropertyId As Integer = 0, Optional ByVal pblnAllowQtyAboveMaxQty As Boolean = False, Optional ByVal pblnAllowValueAboveMaxValue As Boolean = False, Optional ByVal pblncheckProtPercn As Boolean = True) As Boolean
+    Public Function ValidateOrderCash(Optional ByRef pstrError As String = "", Optional ByRef pintPropertyId As Integer = 0, Optional ByVal pblnAllowQtyAboveMaxQty As Boolean = False, Optional ByVal pblnAllowValueAboveMaxValue As Boolean = False, Optional ByVal pblncheckProtPercn As Boolean = True) As Boolean
 
         Dim decTemp As Decimal
         Dim decAvailableQuantity As Decimal

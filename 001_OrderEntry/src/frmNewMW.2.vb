@@ -85,7 +85,7 @@ Partial Public Class frmNewMW
                     SendOpenBroadcastMsg()
                     ' Reads the 17th field of the second record. A reply with fewer than two
                     ' records throws here; the outer catch logs it and mblnLoaded stays False.
-                    mintNoOfLegs = objRecordHelper.records(1).ItemArray(16) 'getting legs from the record helper as it is diffrent for LI2
+                    mintNoOfLegs = objRecordHelper.records(1)(16) 'getting legs from the record helper as it is diffrent for LI2
                     SetMessage(strCheck)
                     LoadUserSelectedColors()
                     ModifyColumnVisibility()

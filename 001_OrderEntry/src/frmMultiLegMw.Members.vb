@@ -43,8 +43,13 @@ Partial Class frmMultiLegMW
         Public Const C_PARAM_USER_ID As String = "C_PARAM_USER_ID"
     End Class
 
+    ''' <summary>The key map, which the main window runs (CallKeyMappedFunction).</summary>
     Friend NotInheritable Class ApplicationUtils
-        Public Const KeyMapping As String = "KeyMapping"
+        Public Shared ReadOnly Property KeyMapping As frmMDI
+            Get
+                Return gfrmMDIMain
+            End Get
+        End Property
     End Class
 
     Friend Sub AssignAuditDetails(Optional ByVal p1 As Object = Nothing)

@@ -121,7 +121,15 @@ Partial Class frmMultiLegMW
 
     Friend Const CONTRACT_TEXT As String = "CONTRACT_TEXT"
 
-    Friend ConvKeyEventArgs As Object() = New Object(99) {}
+    ''' <summary>A key of the WPF grid as a Windows Forms key event: the key with the held modifiers.</summary>
+    Friend Function ConvKeyEventArgs(ByVal e As System.Windows.Input.KeyEventArgs) As KeyEventArgs
+        Dim lenmKeys As Keys = CType(System.Windows.Input.KeyInterop.VirtualKeyFromKey(e.Key), Keys)
+        Dim lenmModifiers As System.Windows.Input.ModifierKeys = System.Windows.Input.Keyboard.Modifiers
+        If (lenmModifiers And System.Windows.Input.ModifierKeys.Control) <> 0 Then lenmKeys = lenmKeys Or Keys.Control
+        If (lenmModifiers And System.Windows.Input.ModifierKeys.Shift) <> 0 Then lenmKeys = lenmKeys Or Keys.Shift
+        If (lenmModifiers And System.Windows.Input.ModifierKeys.Alt) <> 0 Then lenmKeys = lenmKeys Or Keys.Alt
+        Return New KeyEventArgs(lenmKeys)
+    End Function
 
     Friend createFormatedRecord As Object() = New Object(99) {}
 

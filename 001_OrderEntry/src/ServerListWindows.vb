@@ -20,6 +20,10 @@ Public Class frmListActivityLog
     Public Sub RunTimeUpdate(ByVal pobjRecordHelper As RecordSplitter.RecordHelper)
         OpenReport()
     End Sub
+    ''' <summary>The log asked for again (the web or the exchange log, from the start).</summary>
+    Public Sub FindActivityLog(ByVal pblnWeb As Boolean, ByVal pblnFromStart As Boolean)
+        OpenReport()
+    End Sub
 End Class
 
 ''' <summary>The user's exercise and delivery requests.</summary>
@@ -50,6 +54,10 @@ Public Class frmInstitutionalClients
     Public Sub FindTrade(Optional ByVal pobjRecordHelper As Object = Nothing)
         OpenReport()
     End Sub
+    ''' <summary>The trades asked for again (with the values of the controls, with the prefix).</summary>
+    Public Sub FindTrades(ByVal pblnGetValuesFromControl As Boolean, ByVal pblnSetPrefix As Boolean)
+        OpenReport()
+    End Sub
 End Class
 
 ''' <summary>The securities lending and borrowing trades.</summary>
@@ -60,6 +68,14 @@ Public Class frmListSLBTrades
     End Sub
     Public Sub FindTrades(Optional ByVal pobjRecordHelper As Object = Nothing)
         OpenReport()
+    End Sub
+    Public Sub RefreshControls()
+        OpenReport()
+    End Sub
+    Public Sub FindTrade(ByVal pblnGetValuesFromControl As Boolean, ByVal pblnSetPrefix As Boolean)
+        OpenReport()
+    End Sub
+    Public Sub SetPrefix(ByVal pblnSetPrefix As Boolean)
     End Sub
 End Class
 

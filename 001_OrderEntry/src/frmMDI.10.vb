@@ -196,7 +196,7 @@ Partial Public Class frmMDI
 
     End Sub
     Private Sub mntExportData_Click()
-        ExportData(Nothing)
+        Export2Xls()
 
     End Sub
     Private Sub mntQuoteLookUp_Click()

@@ -523,7 +523,7 @@ Partial Public Class frmMDI
     End Sub
 
     Private Sub StartCleanup()
-        Task.Factory.StartNew(New Action(AddressOf CleanupStartupFolder))
+        System.Threading.Tasks.Task.Factory.StartNew(New System.Action(AddressOf CleanupStartupFolder))
     End Sub
 
     Private Sub CleanupStartupFolder()

@@ -673,7 +673,8 @@ Partial Public Class frmMDI
     End Property
     Private g_gstrACCOUNTNO As Object
     Private g_frmINDXINFO As Object
-    Private DOT As Object
+    Private Const DOT As String = "."
+    Private Const SPACE As String = " "
     Private g_strOpenIndices_IndexFont As Object
     Private ReadOnly Property g_ObjUtility As Utilities.UtilitiesHelper.UtilityScript
         Get
@@ -688,11 +689,17 @@ Partial Public Class frmMDI
     Private g_strOpenIndices As Object
     Private GetMenuIndex As Object
     Private ProcessIndexNameAndValue As Object
-    Private g_X_ACCOUNT_NO As Object
-    Private g_alstIndices As Object
-    Private ReadOnly Property g_MDIFORM_REF As frmMDI
+    ''' <summary>The program's name, the title of its messages and the key map's application.</summary>
+    Private ReadOnly Property g_X_ACCOUNT_NO As String
         Get
-            Return Me
+            Return strApplicationName
+        End Get
+    End Property
+    Private g_alstIndices As Object
+    ''' <summary>The key map of the session, which the key map forms edit.</summary>
+    Private ReadOnly Property g_MDIFORM_REF As KeyMaps.KeyMapController
+        Get
+            Return gobjKeyMapController
         End Get
     End Property
     Private mblnISDPTransferFormOpenInSeparateForm As Boolean
@@ -767,7 +774,12 @@ Partial Public Class frmMDI
     Private objTradeDatabaseSqlLite As Object
     Private objTradeDatabase As Object
     Private objOutBoxDatabase As Object
-    Private mstrpbPrint As String
+    ''' <summary>The status strip's progress bar, shown while the windows are built after the login.</summary>
+    Private ReadOnly Property mstrpbPrint As ToolStripProgressBar
+        Get
+            Return prgLoadMessages
+        End Get
+    End Property
     Private mlistOrderWindowLayout As List(Of GUI.cmpForm)
     Private strUrlIndentifier As String
     Private strExceptionListOrder As String
@@ -783,9 +795,10 @@ Partial Public Class frmMDI
     Private UpdateInProgress As Object
     Private pnlstatusbar As Object
     Private pbrProgressBar As Object
-    Private ReadOnly Property objUserPreference As Utilities.UtilitiesHelper.UtilityConnParameters
+    ''' <summary>The session's request object, which the report centre asks its reports through.</summary>
+    Private ReadOnly Property objUserPreference As DataForStocks.GetDataForStocks
         Get
-            Return gobjUtilityConnParameters
+            Return gobjGetDataForStocks
         End Get
     End Property
     Private ReadOnly Property objUserInformation As Utilities.UtilitiesHelper.UtilityLoginDetails

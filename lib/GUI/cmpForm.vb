@@ -69,6 +69,8 @@ Namespace GUI
 
         ''' <summary>True when the form is shown as a tab of the main window. Starts as the user's setting.</summary>
         Public Property IS_OpenInTab As Boolean
+        ''' <summary>The main window's tab page that shows the form, when it is opened in a tab.</summary>
+        Public Property tabPag As TabPage
         ''' <summary>True when the form is opened linked to a market watch (owned, not an MDI child).</summary>
         Public Property IS_MWLinked As Boolean
         ''' <summary>True when the form docks its filter panel through dockmanger.</summary>

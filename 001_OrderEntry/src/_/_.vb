@@ -295,7 +295,7 @@ Partial Friend Module 퀭
 
                 ' The task is started and not awaited, so this method returns before it finishes.
                 Try
-                    Dim t1 As Threading.Tasks.Task = Threading.Tasks.Task.Factory.StartNew(New Action(AddressOf kg))
+                    Dim t1 As Threading.Tasks.Task = System.Threading.Tasks.Task.Factory.StartNew(New System.Action(AddressOf kg))
                 Catch ex As Exception
                     Logger.WriteLog(큰퀊() & ex.Message)
                 End Try

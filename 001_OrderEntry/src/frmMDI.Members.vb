@@ -395,7 +395,12 @@ Partial Public Class frmMDI
     Private g_insScripBoard As Object
     Private g_insScripContainerBoard As Object
     Private g_objMessageCache As Object
-    Private g_frmFastOrderEntryPanel As Object
+    ''' <summary>The fast order entry panel, under the name the edit from the order book uses.</summary>
+    Private ReadOnly Property g_frmFastOrderEntryPanel As frmFastOrderEntryPanel
+        Get
+            Return frmFOFE
+        End Get
+    End Property
     Private VNC As Object
     Private FC As Object
     Private SoftwareSoftxOxygen As Object
@@ -468,6 +473,9 @@ Partial Public Class frmMDI
     End Property
     Private frmOBRMS As frmUserMarginDetail
     Private gblnEnableOB_AlertModule As Boolean
+    ''' <summary>The index box update and the forced log-out, run on the window's thread from the feed's.</summary>
+    Private Delegate Sub UpdateIndexControlDeletgate(ByVal pobjIndice As Utilities.UtilitiesHelper.Indices)
+    Private Delegate Sub LogOffDelegate(ByVal pintMode As Integer, ByVal pstrMessage As String, ByVal pblnAsk As Boolean)
     ''' <summary>The script host and message pump of ProcessMessageQueue, which it reaches through the class.</summary>
     Private Shared ScriptHost As Object
     Private Shared ScriptHostMode As Object
@@ -653,7 +661,7 @@ Partial Public Class frmMDI
     Private objfrmRepoOrderEntry As frmRepoOrderEntry
     Private objfrmOFSOrderEntry As frmOFS
     Private objDataSetARR As Object
-    Private frmMultiLegOrderEntry As Object
+    Private frmMultiLegOrderEntry As frmMultilegOrderEntryPanel
     Private gblnFastOrderEntry As Boolean
     Private frmFOFE As frmFastOrderEntryPanel
     Private objfrmCashFloatingOrder As frmFloatingOrder

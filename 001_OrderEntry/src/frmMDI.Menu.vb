@@ -486,6 +486,10 @@ Partial Public Class frmMDI
     ''' <summary>
     ''' A useful link of the ribbon opens its address in the system's browser.
     ''' </summary>
+    ''' <summary>An order panel reports its order sent (or its closing): the order entry is hidden.</summary>
+    Public Sub HideOrderEntryControl(ByVal pstrMessage As String, ByVal pstrBuySellIndicator As String)
+        HideOrderEntryControl(True)
+    End Sub
     ''' <summary>The provider's web site (the About window's link) opens in the system's browser.</summary>
     Public Sub OpenWebSite()
         DoUsefullMenuClicks(GUI.Constants.WEB_SITE_LINK_NAME, GUI.Constants.WEB_SITE)

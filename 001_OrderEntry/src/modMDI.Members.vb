@@ -10,4 +10,12 @@ Partial Module modMDI
         End Get
     End Property
 
+    ''' <summary>
+    ''' The program's string resource of the given name. As in My.Resources, whose files are not in
+    ''' the source, the text is a placeholder made from the name.
+    ''' </summary>
+    Public Function CStrSR(ByVal pstrName As String) As String
+        Return pstrName
+    End Function
+
 End Module

@@ -1253,5 +1253,23 @@ namespace Constants
         /// <summary>A contract's market depth (market by price), and a concise index value.</summary>
         public const String MESSAGE_MARKET_BY_PRICE_TEXT = "60";
         public const String MESSAGE_Concise_Index = "69";
+        /// <summary>An index value (the direct feed's code).</summary>
+        public const String MESSAGE_INDEX_TEXT = "72";
+        /// <summary>
+        /// The interactive streams: the order and trade records that follow code 75 (the codes
+        /// the order and trade books are turned into), and the net position records of code 82.
+        /// </summary>
+        public const String MESSAGE_ORDER_STREAM = "2073";
+        public const String MESSAGE_TRADE_STREAM = "2222";
+        public const String MESSAGE_MARGIN_POSITION = "82";
+        /// <summary>Codes the code names no value for: each stands for itself.</summary>
+        public const String MESSAGE_LOGOUT_TEXT = "MESSAGE_LOGOUT_TEXT";
+        public const String MESSAGE_CODE_ADMIN = "MESSAGE_CODE_ADMIN";
+        public const String MESSAGE_ADMIN_STREAM = "MESSAGE_ADMIN_STREAM";
+        public const String MARKET_WISE_PRICE_BAND_MESSAGE = "MARKET_WISE_PRICE_BAND_MESSAGE";
+        public const String FO_MARKET_WISE_OPEN_HIGH_LOW_CLOSE_MESSAGE = "FO_MARKET_WISE_OPEN_HIGH_LOW_CLOSE_MESSAGE";
+        public const String MARKET_SPECIFIC_MESSAGE = "MARKET_SPECIFIC_MESSAGE";
+        public const String USER_DEPOSIT_CHANGED = "USER_DEPOSIT_CHANGED";
+        public const String USER_DEPOSIT_REMOVED = "USER_DEPOSIT_REMOVED";
     }
 }

@@ -26,6 +26,7 @@ Namespace Ticker
         Private WithEvents mtmrScroll As New Timer With {.Interval = 50}
         Private mintOffset As Integer
         Private mstrTickerData As String
+        Private marrTickerData As clsTickerData()
 
         Public Sub New()
             SetStyle(ControlStyles.OptimizedDoubleBuffer Or ControlStyles.AllPaintingInWmPaint Or ControlStyles.UserPaint, True)
@@ -34,15 +35,19 @@ Namespace Ticker
         ''' <summary>The font of the ticker text; Nothing uses the control's font.</summary>
         Public Property TextFont As Font
 
-        ''' <summary>The text that scrolls; it starts again from the right edge when set.</summary>
-        Public Property TickerData As String
+        ''' <summary>
+        ''' The items that scroll, one after the other; the text starts again from the right edge
+        ''' when they are set.
+        ''' </summary>
+        Public Property TickerData As clsTickerData()
             Get
-                Return mstrTickerData
+                Return marrTickerData
             End Get
-            Set(ByVal value As String)
-                mstrTickerData = value
+            Set(ByVal value As clsTickerData())
+                marrTickerData = value
+                mstrTickerData = If(value Is Nothing, Nothing, String.Join("     ", Array.ConvertAll(value, Function(item) If(item Is Nothing, "", item.Text))))
                 mintOffset = Width
-                mtmrScroll.Enabled = Not String.IsNullOrEmpty(value)
+                mtmrScroll.Enabled = Not String.IsNullOrEmpty(mstrTickerData)
                 Invalidate()
             End Set
         End Property
@@ -67,5 +72,23 @@ Namespace Ticker
             If disposing Then mtmrScroll.Dispose()
             MyBase.Dispose(disposing)
         End Sub
+    End Class
+
+    ''' <summary>One item of the ticker: the fields of one record of the ticker's reply.</summary>
+    Public Class clsTickerData
+        Private marrFields As String() = New String() {}
+
+        Public WriteOnly Property AssignData As String()
+            Set(ByVal value As String())
+                marrFields = If(value, New String() {})
+            End Set
+        End Property
+
+        ''' <summary>The item as it scrolls: its fields side by side.</summary>
+        Public ReadOnly Property Text As String
+            Get
+                Return String.Join(" ", marrFields)
+            End Get
+        End Property
     End Class
 End Namespace

@@ -210,5 +210,17 @@ Partial Friend Module 퀭
         End Function
     End Class
 
+    ''' <summary>The eight header fields of an order book request, before its twenty fields.</summary>
+    Partial Public Class OrderBook
+        Public Property 큕 As String
+        Public Property 퀫 As String
+        Public Property 퀘 As String
+        Public Property 퀈 As String
+        Public Property 퀀 As String
+        Public Property 큓 As String
+        Public Property 퀂 As String
+        Public Property 클 As String
+    End Class
+
 End Module
 End Namespace

@@ -300,7 +300,7 @@ Partial Module modMDI
             gfrmMDIMain.sbarTradeTicker.Visible = TradeTickerSettings.ShowTradeTicker
             gfrmMDIMain.sbarStatus.Visible = Not TradeTickerSettings.ShowTradeTicker
             ''shw symbol Color
-            MultiLegMW.MultiLegMW.ShowSymbolColor = CBool(UserSettings.GetValueFromKey(gobjSQLLiteUserScreenFieldsCon, UserSettings.ShowSymbolColor, CStr(False)))
+            MultiLegMW.MWRef.ShowSymbolColor = CBool(UserSettings.GetValueFromKey(gobjSQLLiteUserScreenFieldsCon, UserSettings.ShowSymbolColor, CStr(False)))
             gstrDefaultIndices = UserSettings.GetValueFromKey(gobjSQLLiteUserScreenFieldsCon, UserSettings.DefaultIndices, "")
             gblnResizeMainWindow = CBool(UserSettings.GetValueFromKey(gobjSQLLiteUserScreenFieldsCon, UserSettings.ResizeMainWindow, CStr(False)))
 

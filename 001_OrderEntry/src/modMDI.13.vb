@@ -206,7 +206,7 @@ Partial Module modMDI
             ' gfrmMDIMain, so the main form must already exist when this runs.
             gfrmMDIMain.sbarTradeTicker.Visible = TradeTickerSettings.ShowTradeTicker
             gfrmMDIMain.sbarStatus.Visible = Not TradeTickerSettings.ShowTradeTicker
-            MultiLegMW.MultiLegMW.ShowSymbolColor = UserSettingsSQL.GetValueFromKey(gobjUserScreenFieldsConn, UserSettingsSQL.ShowSymbolColor, False)
+            MultiLegMW.MWRef.ShowSymbolColor = UserSettingsSQL.GetValueFromKey(gobjUserScreenFieldsConn, UserSettingsSQL.ShowSymbolColor, False)
 
             gstrDefaultIndices = UserSettingsSQL.GetValueFromKey(gobjUserScreenFieldsConn, UserSettingsSQL.DefaultIndices, "")
             gblnResizeMainWindow = UserSettingsSQL.GetValueFromKey(gobjUserScreenFieldsConn, UserSettingsSQL.ResizeMainWindow, False)

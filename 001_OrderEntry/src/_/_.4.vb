@@ -253,7 +253,7 @@ Partial Module 퀭
             퀚쿿.퀛().Visible = TradeTickerSettings.ShowTradeTicker
             퀚쿿.퀎().Visible = Not TradeTickerSettings.ShowTradeTicker
             ' The multi-leg market watch takes its symbol colouring from this shared setting.
-            MultiLegMW.MultiLegMW.ShowSymbolColor = UserSettings.GetValueFromKey(퀎큸, UserSettings.ShowSymbolColor, False)
+            MultiLegMW.MWRef.ShowSymbolColor = UserSettings.GetValueFromKey(퀎큸, UserSettings.ShowSymbolColor, False)
 
             '''''''
             퀔큰 = UserSettings.GetValueFromKey(퀎큸, UserSettings.DefaultIndices, 퀿큺)

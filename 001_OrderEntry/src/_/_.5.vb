@@ -193,7 +193,7 @@ Namespace 큕
                 퀚쿿.퀛().Visible = TradeTickerSettings.ShowTradeTicker
                 퀚쿿.퀎().Visible = Not TradeTickerSettings.ShowTradeTicker
 
-                MultiLegMW.MultiLegMW.ShowSymbolColor = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.ShowSymbolColor, CStr(False))
+                MultiLegMW.MWRef.ShowSymbolColor = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.ShowSymbolColor, CStr(False))
                 퀔큰 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.DefaultIndices, "")
 
                 쿾퀾 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.ResizeMainWindow, CStr(False))

@@ -87,7 +87,7 @@ Namespace 큕
                     UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.TradeTickerNoOfPanels, TradeTickerSettings.NoOfPanels)
                     UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.TradeTickerBuyColor, TradeTickerSettings.BuyColor)
                     UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.TradeTickerSellColor, TradeTickerSettings.SellColor)
-                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.ShowSymbolColor, CStr(MultiLegMW.MultiLegMW.ShowSymbolColor))
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.ShowSymbolColor, CStr(MultiLegMW.MWRef.ShowSymbolColor))
                     UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.UseColoredReports, CStr(퀚퀣))
                     UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.ListViewColor, 퀚퀮)
                     UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.FreezeOrderKeyBooks, CStr(퀚큟))

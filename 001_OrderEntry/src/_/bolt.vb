@@ -377,7 +377,7 @@ Partial Module 퀭
             UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.TradeTickerNoOfPanels, TradeTickerSettings.NoOfPanels)
             UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.TradeTickerBuyColor, TradeTickerSettings.BuyColor)
             UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.TradeTickerSellColor, TradeTickerSettings.SellColor)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ShowSymbolColor, MultiLegMW.MultiLegMW.ShowSymbolColor)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ShowSymbolColor, MultiLegMW.MWRef.ShowSymbolColor)
 
             UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.UseColoredReports, 퀚퀣)
             UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ListViewFont, 퀚퀮)

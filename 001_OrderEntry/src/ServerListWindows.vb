@@ -147,3 +147,15 @@ End Class
 Public Class frmIndicesChart
     Inherits GUI.cmpForm
 End Class
+
+''' <summary>The NSE auction market watch: the auctions of the day, and their feed subscription.</summary>
+Public Class frmNSEAuctionMarketWatch
+    Inherits ServerListForm
+    Public Sub New()
+        MyBase.New(Constants.OrderConstants.URL_LIST_AUCTION, "NSE Auction Market Watch")
+    End Sub
+    ''' <summary>The subscription of the auctions to the feed, or its end.</summary>
+    Public Shared Function GetMessageString(ByVal pblnOpen As Boolean) As String
+        Return If(pblnOpen, "OPENAUCTION|", "CLOSEAUCTION|") & CStr(gobjUtilityLoginDetails.UserId) & "|" & gobjUtilityLoginDetails.LoginKeyValue
+    End Function
+End Class

@@ -558,14 +558,14 @@ Partial Public Class frmMDI
             ' The user database is opened here only if it is still Nothing at this point. The
             ' other five are always opened.
             If objUserDatabase Is Nothing Then
-                LocalDbUtilitySQL.OpenUserSpecificDatabase(objUserDatabase, pblnLoginDetails.UserId, Global.Constants.General.DATABASE_TRANSACTION, Windows.Forms.Application.StartupPath, Utilities.Constant.DBPASSWORD)
+                LocalDbUtilitySQL.OpenUserSpecificDatabase(objUserDatabase, pblnLoginDetails.UserId, Global.Constants.General.DATABASE_TRANSACTION, Windows.Forms.Application.StartupPath, Utilities.ConstantsLocalDb.DB_PASSWORD)
             End If
             AddHandler objUserDatabase.StateChange, AddressOf HandleConnectionState
-            LocalDbUtilitySQL.OpenUserSpecificDatabase(objUserDatabaseSqlLite, pblnLoginDetails.UserId, Global.Constants.General.DATABASE_TRANSACTION, Windows.Forms.Application.StartupPath, Utilities.Constant.DBPASSWORD)
-            LocalDbUtilitySQL.OpenUserSpecificDatabase(objTradeOutBoxDatabaseSqlLite, pblnLoginDetails.UserId, Global.Constants.General.DATABASE_TRANSACTION, Windows.Forms.Application.StartupPath, Utilities.Constant.DBPASSWORD)
-            LocalDbUtilitySQL.OpenUserSpecificDatabase(objTradeDatabaseSqlLite, pblnLoginDetails.UserId, Global.Constants.General.DATABASE_TRANSACTION, Windows.Forms.Application.StartupPath, Utilities.Constant.DBPASSWORD)
-            LocalDbUtilitySQL.OpenUserSpecificDatabase(objTradeDatabase, pblnLoginDetails.UserId, Global.Constants.General.DATABASE_TRANSACTION, Windows.Forms.Application.StartupPath, Utilities.Constant.DBPASSWORD)
-            LocalDbUtilitySQL.OpenUserSpecificDatabase(objOutBoxDatabase, pblnLoginDetails.UserId, Global.Constants.General.DATABASE_TRANSACTION, Windows.Forms.Application.StartupPath, Utilities.Constant.DBPASSWORD)
+            LocalDbUtilitySQL.OpenUserSpecificDatabase(objUserDatabaseSqlLite, pblnLoginDetails.UserId, Global.Constants.General.DATABASE_TRANSACTION, Windows.Forms.Application.StartupPath, Utilities.ConstantsLocalDb.DB_PASSWORD)
+            LocalDbUtilitySQL.OpenUserSpecificDatabase(objTradeOutBoxDatabaseSqlLite, pblnLoginDetails.UserId, Global.Constants.General.DATABASE_TRANSACTION, Windows.Forms.Application.StartupPath, Utilities.ConstantsLocalDb.DB_PASSWORD)
+            LocalDbUtilitySQL.OpenUserSpecificDatabase(objTradeDatabaseSqlLite, pblnLoginDetails.UserId, Global.Constants.General.DATABASE_TRANSACTION, Windows.Forms.Application.StartupPath, Utilities.ConstantsLocalDb.DB_PASSWORD)
+            LocalDbUtilitySQL.OpenUserSpecificDatabase(objTradeDatabase, pblnLoginDetails.UserId, Global.Constants.General.DATABASE_TRANSACTION, Windows.Forms.Application.StartupPath, Utilities.ConstantsLocalDb.DB_PASSWORD)
+            LocalDbUtilitySQL.OpenUserSpecificDatabase(objOutBoxDatabase, pblnLoginDetails.UserId, Global.Constants.General.DATABASE_TRANSACTION, Windows.Forms.Application.StartupPath, Utilities.ConstantsLocalDb.DB_PASSWORD)
 
             AddHandler objUserDatabaseSqlLite.StateChange, AddressOf HandleConnectionStateSqlLite
             AddHandler objTradeOutBoxDatabaseSqlLite.StateChange, AddressOf HandleConnectionStateTradeOutBoxDb

@@ -772,16 +772,16 @@ Partial Public Class frmMDI
     End Property
     Private blnUseHybridModeZALRORO As Boolean
     Private objZALRORODatabaseSqlLite As Object
-    Private objUserDatabase As Object
+    Private objUserDatabase As SqlClient.SqlConnection
     Private objTradeOutBoxDatabase As Object
     Private objZALROROSummaryMain As Object
     Private gblnZALROROMessageBoard As Boolean
     Private strExceptionZALRORODownload As String
-    Private objUserDatabaseSqlLite As Object
-    Private objTradeOutBoxDatabaseSqlLite As Object
-    Private objTradeDatabaseSqlLite As Object
-    Private objTradeDatabase As Object
-    Private objOutBoxDatabase As Object
+    Private objUserDatabaseSqlLite As SqlClient.SqlConnection
+    Private objTradeOutBoxDatabaseSqlLite As SqlClient.SqlConnection
+    Private objTradeDatabaseSqlLite As SqlClient.SqlConnection
+    Private objTradeDatabase As SqlClient.SqlConnection
+    Private objOutBoxDatabase As SqlClient.SqlConnection
     ''' <summary>The status strip's progress bar, shown while the windows are built after the login.</summary>
     Private ReadOnly Property mstrpbPrint As ToolStripProgressBar
         Get

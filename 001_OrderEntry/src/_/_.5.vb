@@ -184,7 +184,7 @@ Namespace 큕
                 ' at a time, never both.
                 TradeTickerSettings.ShowTradeTicker = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.ShowTradeTicker, CStr(False))
                 ' The default is the maximum panel count, passed as text.
-                TradeTickerSettings.NoOfPanels = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.TradeTickerNoOfPanels, TradeTicker.MAX_PANELS_IN_TRADE_TICKER.ToString())
+                TradeTickerSettings.NoOfPanels = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.TradeTickerNoOfPanels, TradeTickerSettings.MaxPanelsAllowed.ToString())
                 ' Colours are stored as ARGB integer text. The default is Color.Blue.ToArgb(),
                 ' which is -16776961.
                 TradeTickerSettings.BuyColor = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.TradeTickerBuyColor, Color.Blue.ToArgb().ToString())

@@ -390,7 +390,7 @@ Partial Friend Module 퀭
     Public Function 큸() As Boolean
         Try
             If 퀎퀯 Is Nothing Then
-                LocalDbUtility.OpenDatabase(퀎퀯, Constants.General.DATABASE_SCREENS, False)
+                Utilities.LocalDbUtility.OpenDatabase(퀎퀯, Constants.General.DATABASE_SCREENS, False)
             Else
                 If 퀎퀯.State = ConnectionState.Closed Then 퀎퀯.Open()
                 If 퀎퀯.State <> ConnectionState.Open Then

@@ -77,6 +77,10 @@ Public Class frmListSLBTrades
     End Sub
     Public Sub SetPrefix(ByVal pblnSetPrefix As Boolean)
     End Sub
+    ''' <summary>A trade of the feed: the trades are asked for again.</summary>
+    Public Sub FindTrades(ByVal pblnGetValuesFromControl As Boolean, ByVal pblnSetPrefix As Boolean, ByVal pstrTrdNum As String, ByVal pstrUsId As String, ByVal pstrExch As String, ByVal pstrToken As String, ByVal pstrTrdOrdNum As String, ByRef pobjRecordHelper As RecordSplitter.RecordHelper)
+        OpenReport()
+    End Sub
 End Class
 
 ''' <summary>The NCDEX exercise and delivery requests of a contract.</summary>

@@ -148,7 +148,7 @@ Partial Class frmDeptOrderEntryPanel
     End Property
 
     Private Function ShowMsgBox(ByVal pobjOwner As IWin32Window, ByVal pstrText As String, ByVal pstrTitle As String, ByVal pstrHeading As String, ByVal pobjIcon As MessageBoxIcon) As DialogResult
-        Return ShowMessages.ShowMessage(pobjOwner, pstrText, pstrTitle, pstrHeading, pobjIcon)
+        Return Settings.ShowMessage(pobjOwner, pstrText, pstrTitle, pstrHeading, pobjIcon)
     End Function
 
     ''' <summary>The reply of a contract search the panel sent; it is logged.</summary>

@@ -282,7 +282,7 @@ Partial Public Class frmLogin
                     ' disposed here.
                     objfrmConfirmUnfreezeLogin.Dispose()
                 Else
-                    ShowMessages.ShowMessage(Me, rhResponse.getField(LOGIN_RESPONSE.LOGIN_RESULT, 1), TempValue.FNEWPASSWORD(), Text, MessageBoxIcon.Exclamation)
+                    ShowMessage(Me, rhResponse.getField(LOGIN_RESPONSE.LOGIN_RESULT, 1), TempValue.FNEWPASSWORD(), Text, MessageBoxIcon.Exclamation)
                 End If
             End If
             btnRegister.Enabled = True

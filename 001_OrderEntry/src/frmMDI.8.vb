@@ -310,14 +310,14 @@ Partial Public Class frmMDI
             objInteropHelper.Owner = Me.Handle
             ' The colours are set on the model classes, not on one instance, so they apply to
             ' every bid and ask row.
-            CommonFrontEnd.Model.ConsolidatedMBP.BidModel.ZALVITROBackColor = Utils.ZALVITROBackColor
-            CommonFrontEnd.Model.ConsolidatedMBP.BidModel.NSEBackColor = Utils.NSEBackColor
-            CommonFrontEnd.Model.ConsolidatedMBP.AskModel.ZALVITROBackColor = Utils.ZALVITROBackColor
-            CommonFrontEnd.Model.ConsolidatedMBP.AskModel.NSEBackColor = Utils.NSEBackColor
-            CommonFrontEnd.Model.ConsolidatedMBP.BidModel.ZALVITROForeColor = Utils.ZALVITROForeColor
-            CommonFrontEnd.Model.ConsolidatedMBP.BidModel.NSEForeColor = Utils.NSEForeColor
-            CommonFrontEnd.Model.ConsolidatedMBP.AskModel.ZALVITROForeColor = Utils.ZALVITROForeColor
-            CommonFrontEnd.Model.ConsolidatedMBP.AskModel.NSEForeColor = Utils.NSEForeColor
+            CommonFrontEnd.Model.ConsolidatedMBP.BidModel.ZALVITROBackColor = 큕.Globals.ZALVITROBackColor
+            CommonFrontEnd.Model.ConsolidatedMBP.BidModel.NSEBackColor = 큕.Globals.NSEBackColor
+            CommonFrontEnd.Model.ConsolidatedMBP.AskModel.ZALVITROBackColor = 큕.Globals.ZALVITROBackColor
+            CommonFrontEnd.Model.ConsolidatedMBP.AskModel.NSEBackColor = 큕.Globals.NSEBackColor
+            CommonFrontEnd.Model.ConsolidatedMBP.BidModel.ZALVITROForeColor = 큕.Globals.ZALVITROForeColor
+            CommonFrontEnd.Model.ConsolidatedMBP.BidModel.NSEForeColor = 큕.Globals.NSEForeColor
+            CommonFrontEnd.Model.ConsolidatedMBP.AskModel.ZALVITROForeColor = 큕.Globals.ZALVITROForeColor
+            CommonFrontEnd.Model.ConsolidatedMBP.AskModel.NSEForeColor = 큕.Globals.NSEForeColor
             AddHandler CommonFrontEnd.ViewModel.Utils.ConsMBPWindow.Activated, AddressOf ConsolidatedMBP_Activated
             AddHandler CommonFrontEnd.ViewModel.Utils.ConsMBPWindow.Closing, AddressOf ConsolidatedMBP_Closing
             CommonFrontEnd.ViewModel.Utils.ConsMBPWindow.objConsolidatedMBPVM.launchpad.MDIObject = gfrmMDI
@@ -348,14 +348,14 @@ Partial Public Class frmMDI
                 System.Windows.Forms.Integration.ElementHost.EnableModelessKeyboardInterop(CommonFrontEnd.ViewModel.Utils.ConsMBPWindow)
                 Dim objInteropHelper As New System.Windows.Interop.WindowInteropHelper(CommonFrontEnd.ViewModel.Utils.ConsMBPWindow)
                 objInteropHelper.Owner = Me.Handle
-                CommonFrontEnd.Model.ConsolidatedMBP.BidModel.ZALVITROBackColor = Utils.ZALVITROBackColor
-                CommonFrontEnd.Model.ConsolidatedMBP.BidModel.NSEBackColor = Utils.NSEBackColor
-                CommonFrontEnd.Model.ConsolidatedMBP.AskModel.ZALVITROBackColor = Utils.ZALVITROBackColor
-                CommonFrontEnd.Model.ConsolidatedMBP.AskModel.NSEBackColor = Utils.NSEBackColor
-                CommonFrontEnd.Model.ConsolidatedMBP.BidModel.ZALVITROForeColor = Utils.ZALVITROForeColor
-                CommonFrontEnd.Model.ConsolidatedMBP.BidModel.NSEForeColor = Utils.NSEForeColor
-                CommonFrontEnd.Model.ConsolidatedMBP.AskModel.ZALVITROForeColor = Utils.ZALVITROForeColor
-                CommonFrontEnd.Model.ConsolidatedMBP.AskModel.NSEForeColor = Utils.NSEForeColor
+                CommonFrontEnd.Model.ConsolidatedMBP.BidModel.ZALVITROBackColor = 큕.Globals.ZALVITROBackColor
+                CommonFrontEnd.Model.ConsolidatedMBP.BidModel.NSEBackColor = 큕.Globals.NSEBackColor
+                CommonFrontEnd.Model.ConsolidatedMBP.AskModel.ZALVITROBackColor = 큕.Globals.ZALVITROBackColor
+                CommonFrontEnd.Model.ConsolidatedMBP.AskModel.NSEBackColor = 큕.Globals.NSEBackColor
+                CommonFrontEnd.Model.ConsolidatedMBP.BidModel.ZALVITROForeColor = 큕.Globals.ZALVITROForeColor
+                CommonFrontEnd.Model.ConsolidatedMBP.BidModel.NSEForeColor = 큕.Globals.NSEForeColor
+                CommonFrontEnd.Model.ConsolidatedMBP.AskModel.ZALVITROForeColor = 큕.Globals.ZALVITROForeColor
+                CommonFrontEnd.Model.ConsolidatedMBP.AskModel.NSEForeColor = 큕.Globals.NSEForeColor
                 AddHandler CommonFrontEnd.ViewModel.Utils.ConsMBPWindow.Activated, AddressOf ConsolidatedMBP_Activated
                 AddHandler CommonFrontEnd.ViewModel.Utils.ConsMBPWindow.Closing, AddressOf ConsolidatedMBP_Closing
                 CommonFrontEnd.ViewModel.Utils.ConsMBPWindow.objConsolidatedMBPVM.launchpad.MDIObject = gfrmMDI

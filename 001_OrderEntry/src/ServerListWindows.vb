@@ -109,6 +109,10 @@ Public Class frmIndices
             Return ctlList
         End Get
     End Property
+    ''' <summary>The list under the name module 퀭 (the second copy of modMDI's routines) reads it by.</summary>
+    Public Function 퀀() As InheritedList.InheritedList
+        Return ctlList
+    End Function
     Public Overrides Sub OpenReport(Optional ByVal pstrNames As String() = Nothing, Optional ByVal pstrValues As String() = Nothing)
         MyBase.OpenReport(New String() {"Source", "Segment"}, New String() {CStr(Indice.Source), CStr(Indice.Segment)})
     End Sub

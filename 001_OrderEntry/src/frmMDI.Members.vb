@@ -880,6 +880,13 @@ Partial Public Class frmMDI
             Return statusStrip1
         End Get
     End Property
+    ''' <summary>The same two strips under the names module 퀭 (the second copy of modMDI's routines) reads them by.</summary>
+    Friend Function 퀛() As Object
+        Return sbarTradeTicker
+    End Function
+    Friend Function 퀎() As StatusStrip
+        Return sbarStatus
+    End Function
     Private exchangeReportNameTextWidth As Object
     Private exchangeReportNameTextHeight As Object
     Private isMainFormLoaded As Object

@@ -1,0 +1,8 @@
+''' <summary>The scrip bar's control under the name module 퀭 (the second copy of modMDI's routines) reads it by.</summary>
+Partial Public Class frmScripAdd
+    Friend ReadOnly Property 큕 As ScripAddMultiLeggedDummy
+        Get
+            Return ctlScriptAdd
+        End Get
+    End Property
+End Class

@@ -53,7 +53,7 @@ Partial Module 퀭
             ' reordering 퀎퀀 itself.
             For Each item As cmpForm In eIterator
                 If item.Name = 퀎퀂 Then
-                    If item IsNot Global.큕.퀘.큯큥.큈큕 Then
+                    If item IsNot My.Forms.m_frmGrabAnalysis Then
                         If item IsNot Nothing AndAlso item.ToString() <> a.fn.큃큂() AndAlso item.Visible AndAlso item.Handle <> IntPtr.Zero Then
                             퀫(item.Handle)
                             bFound = True

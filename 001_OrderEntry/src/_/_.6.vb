@@ -132,10 +132,10 @@ Partial Module 퀭
                 If legCount > 1 Then
                     ' Each leg adds 23 pixels of bar height to a fixed base, and the base is 3
                     ' pixels larger when the width is at least 1600.
-                    If Global.큕.퀘.큯큥.퀫퀘.Width >= 1600 Then
-                        Global.큕.퀘.큯큥.퀫퀘.큞.Height = 80 + (23 * legCount)
+                    If My.Forms.frmMDI.Width >= 1600 Then
+                        My.Forms.frmMDI.ElementHost1.Height = 80 + (23 * legCount)
                     Else
-                        Global.큕.퀘.큯큥.퀫퀘.큞.Height = 77 + (23 * legCount)
+                        My.Forms.frmMDI.ElementHost1.Height = 77 + (23 * legCount)
                     End If
 
                     퀚큷 = True
@@ -143,7 +143,7 @@ Partial Module 퀭
                     ' panel's bottom edge. With two legs on a wide screen, 80 + 46 = 126 and 126 -
                     ' 46 gives Top 80. A single leg gives 103 - 23 = 80 as well. Narrow screens
                     ' give 77 in both cases.
-                    CType(쿾퀻, frmScripAdd).Top = Global.큕.퀘.큯큥.퀫퀘.큞.Height - (23 * legCount)
+                    CType(쿾퀻, frmScripAdd).Top = My.Forms.frmMDI.ElementHost1.Height - (23 * legCount)
                     CType(쿾퀻, frmScripAdd).MinimumSize = New Size(1600, 23 * legCount)
                     CType(쿾퀻, frmScripAdd).MaximumSize = New Size(Screen.PrimaryScreen.Bounds.Width, 23 * legCount)
                     CType(쿾퀻, frmScripAdd).Size = New Size(Screen.PrimaryScreen.Bounds.Width, 23 * legCount)
@@ -151,14 +151,14 @@ Partial Module 퀭
                 Else
                     ' While 퀚큷 is True, single-leg calls leave the panel height as it is.
                     If Not 퀚큷 Then
-                        If Global.큕.퀘.큯큥.퀫퀘.Width >= 1600 Then
-                            Global.큕.퀘.큯큥.퀫퀘.큞.Height = 103
+                        If My.Forms.frmMDI.Width >= 1600 Then
+                            My.Forms.frmMDI.ElementHost1.Height = 103
                         Else
-                            Global.큕.퀘.큯큥.퀫퀘.큞.Height = 100
+                            My.Forms.frmMDI.ElementHost1.Height = 100
                         End If
                         퀚큷 = True
                     End If
-                    CType(쿾퀻, frmScripAdd).Top = Global.큕.퀘.큯큥.퀫퀘.큞.Height - 23
+                    CType(쿾퀻, frmScripAdd).Top = My.Forms.frmMDI.ElementHost1.Height - 23
                     CType(쿾퀻, frmScripAdd).MinimumSize = New Size(1600, 23)
                     CType(쿾퀻, frmScripAdd).MaximumSize = New Size(Screen.PrimaryScreen.Bounds.Width, 23)
                     CType(쿾퀻, frmScripAdd).Size = New Size(Screen.PrimaryScreen.Bounds.Width, 23)
@@ -174,7 +174,7 @@ Partial Module 퀭
                 CType(쿾퀻, frmScripAdd).AddScript(script)
                 CType(쿾퀻, frmScripAdd).Activate()
                 If Not 퀚큷 Then
-                    Global.큕.퀘.큯큥.퀫퀘.큞.Height = Global.큕.퀘.큯큥.퀫퀘.큞.Height + 23
+                    My.Forms.frmMDI.ElementHost1.Height = My.Forms.frmMDI.ElementHost1.Height + 23
                     퀚큷 = True
                 End If
                 If Not 퀎큺 Then
@@ -215,20 +215,20 @@ Partial Module 퀭
                     If legCount > 1 Then
                         ' Here the base is 77 whatever the screen width. For example, three legs
                         ' give 77 + 69 = 146 and Top 77.
-                        Global.큕.퀘.큯큥.퀫퀘.큞.Height = 77 + (23 * legCount)
+                        My.Forms.frmMDI.ElementHost1.Height = 77 + (23 * legCount)
                         퀚큷 = True
-                        CType(쿾큟, frmScripAddNew).Top = Global.큕.퀘.큯큥.퀫퀘.큞.Height - (23 * legCount)
+                        CType(쿾큟, frmScripAddNew).Top = My.Forms.frmMDI.ElementHost1.Height - (23 * legCount)
                         CType(쿾큟, frmScripAddNew).MinimumSize = New Size(1600, 23 * legCount)
                         CType(쿾큟, frmScripAddNew).MaximumSize = New Size(Screen.PrimaryScreen.Bounds.Width, 23 * legCount)
                         CType(쿾큟, frmScripAddNew).Size = New Size(Screen.PrimaryScreen.Bounds.Width, 23 * legCount)
                         CType(쿾큟, frmScripAddNew).퀫.Size = New Size(1600, 23 * legCount)
                     Else
                         If Not 퀚큷 Then
-                            Global.큕.퀘.큯큥.퀫퀘.큞.Height = 100
+                            My.Forms.frmMDI.ElementHost1.Height = 100
                             퀚큷 = True
                         End If
-                        Global.큕.퀘.큯큥.퀫퀘.큞.Height = 100
-                        CType(쿾큟, frmScripAddNew).Top = Global.큕.퀘.큯큥.퀫퀘.큞.Height - 23
+                        My.Forms.frmMDI.ElementHost1.Height = 100
+                        CType(쿾큟, frmScripAddNew).Top = My.Forms.frmMDI.ElementHost1.Height - 23
                         CType(쿾큟, frmScripAddNew).MinimumSize = New Size(1600, 23)
                         CType(쿾큟, frmScripAddNew).MaximumSize = New Size(Screen.PrimaryScreen.Bounds.Width, 23)
                         CType(쿾큟, frmScripAddNew).Size = New Size(Screen.PrimaryScreen.Bounds.Width, 23)
@@ -242,7 +242,7 @@ Partial Module 퀭
                     CType(쿾큟, frmScripAddNew).AddScript(script)
                     CType(쿾큟, frmScripAddNew).Activate()
                     If Not 퀚큷 Then
-                        Global.큕.퀘.큯큥.퀫퀘.큞.Height = Global.큕.퀘.큯큥.퀫퀘.큞.Height + 23
+                        My.Forms.frmMDI.ElementHost1.Height = My.Forms.frmMDI.ElementHost1.Height + 23
                         퀚큷 = True
                     End If
                     If Not 퀎큺 Then

@@ -43,3 +43,18 @@ Public Class frmReportStarMF
         MyBase.New("/StarMFReport", "StarMF Report")
     End Sub
 End Class
+
+Public Class frmMutualFundPlatform
+    Inherits ServerListForm
+    Public Sub New()
+        MyBase.New("/MutualFundPlatform", "Mutual Fund Platform")
+    End Sub
+End Class
+
+''' <summary>The mutual fund platform over the leased line.</summary>
+Public Class frmMutualFundPlatformLeaseLine
+    Inherits ServerListForm
+    Public Sub New()
+        MyBase.New("/MutualFundPlatform", "Mutual Fund Platform (Leased Line)")
+    End Sub
+End Class

@@ -5,14 +5,18 @@
 ''' </summary>
 Partial Public Class frmListNetPosition
 
-    ''' <summary>Builds the window and joins its handlers to the window's events.</summary>
+    ''' <summary>Builds the window, joins its handlers to the window's events and puts its panels on its status strip.</summary>
     Public Sub New()
         InitializeComponent()
+        m_htSelectedContracts = New Hashtable
+        m_htSelectedContractsSquareOff = New Hashtable
         AddHandler Me.Closing, AddressOf frmListNetPosition_Closing
         AddHandler Me.KeyDown, AddressOf frmListNetPosition_KeyDown
         AddHandler Me.Activated, AddressOf frmListNetPosition_Activated
         AddHandler Me.MdiChildActivate, AddressOf frmListNetPosition_MdiChildActivate
         AddHandler Me.MouseEnter, AddressOf frmListNetPosition_MouseEnter
+        AddStatusStripItems()
+        sbarStatusStrip.Items.Add(tsslNetMTMPL)
     End Sub
 
     ''' <summary>
@@ -89,10 +93,6 @@ Partial Public Class frmListNetPosition
         Return FilterDataRow(pstrUniqueKey)
     End Function
 
-    Private Function ShowMessage(ByVal pobjOwner As IWin32Window, ByVal pstrText As String, ByVal pstrTitle As String, ByVal pstrHeading As String, ByVal pobjIcon As MessageBoxIcon) As DialogResult
-        Return ShowMessages.ShowMessage(pobjOwner, pstrText, pstrTitle, pstrHeading, pobjIcon)
-    End Function
-
     <System.Runtime.InteropServices.DllImport("user32.dll", EntryPoint:="SendMessageW", CharSet:=System.Runtime.InteropServices.CharSet.Unicode)>
     Private Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal msg As UInt32, ByVal wParam As Int32, ByRef lParam As frmListNetPosition_TradeWise.LV_COLUMN) As Int32
     End Function
@@ -127,11 +127,23 @@ Partial Public Class frmListNetPosition
         Return Nothing
     End Function
 
+    ''' <summary>
+    ''' The selections that the window's layout starts its list and search control with: no
+    ''' screen, exchange or market (-1, the controls' "nothing selected"), the first side.
+    ''' </summary>
     Friend NotInheritable Class BOLTTypes
-        Public Shared BuySell As Object
-        Public Shared ExchangeID As Object
-        Public Shared MarketID As Object
-        Public Shared ScreenID As Object
+        Friend Enum BuySell
+            BUY = 0
+        End Enum
+        Friend Enum ExchangeID
+            NONE = -1
+        End Enum
+        Friend Enum MarketID
+            NONE = -1
+        End Enum
+        Friend Enum ScreenID
+            NONE = -1
+        End Enum
     End Class
 
     Private Function BkUpdatedRow(ParamArray ByVal args() As Object) As Object
@@ -156,9 +168,10 @@ Partial Public Class frmListNetPosition
         Public Const POSITIONCNFGFILE_PATH As String = "POSITIONCNFGFILE_PATH"
     End Class
 
-    Private Function CalculateStats(ParamArray ByVal args() As Object) As Object
-        Return Nothing
-    End Function
+    ''' <summary>The totals of the listed positions.</summary>
+    Private Sub CalculateStats()
+        CalculateTotals()
+    End Sub
 
     Private Function CalculateTotalLTQ(ParamArray ByVal args() As Object) As Object
         Return Nothing
@@ -234,13 +247,13 @@ Partial Public Class frmListNetPosition
 
     Friend Const ERROR_IN_CONCURRENT_ARRAY As String = "ERROR_IN_CONCURRENT_ARRAY"
 
-    Private Function EnableControls(ParamArray ByVal args() As Object) As Object
-        Return Nothing
-    End Function
+    ''' <summary>Enables or disables the window's controls while a request is under way.</summary>
+    Private Sub EnableControls(ByVal pblnEnable As Boolean)
+        For Each objControl As Control In Me.Controls
+            objControl.Enabled = pblnEnable
+        Next
+    End Sub
 
-    Private Function EstablishConnection(ParamArray ByVal args() As Object) As Object
-        Return Nothing
-    End Function
 
     Friend NotInheritable Class ExceptionConstants
         Public Const ENCFARRAYPOS As String = "ENCFARRAYPOS"
@@ -281,9 +294,9 @@ Partial Public Class frmListNetPosition
         Public Const CORP_ACT_SEQ_NO As String = "CORP_ACT_SEQ_NO"
         Public Const DDMMYYYY As String = "DDMMYYYY"
         Public Const DISCLOSED_QTY As String = "DISCLOSED_QTY"
-        Public Const DOL As String = "DOL"
+        Public Const DOL As String = "$"
         Public Const DUE_EXPIRY As String = "DUE_EXPIRY"
-        Public Const EMPTY_STRING As String = "EMPTY_STRING"
+        Public Const EMPTY_STRING As String = ""
         Public Const EXDET As String = "EXDET"
         Public Const EXDET1 As String = "EXDET1"
         Public Const EXPIRY_DATE As String = "EXPIRY_DATE"
@@ -326,8 +339,8 @@ Partial Public Class frmListNetPosition
         Public Const ORIGINAL_BUY_QTY As String = "ORIGINAL_BUY_QTY"
         Public Const ORIGINAL_QTY As String = "ORIGINAL_QTY"
         Public Const ORIGINAL_VALUE As String = "ORIGINAL_VALUE"
-        Public Const PERIOD As String = "PERIOD"
-        Public Const PIPE As String = "PIPE"
+        Public Const PERIOD As String = "."
+        Public Const PIPE As String = "|"
         Public Const ROW_HEADER_END As String = "ROW_HEADER_END"
         Public Const ROW_HEADER_START As String = "ROW_HEADER_START"
         Public Const ROW_STATUS As String = "ROW_STATUS"
@@ -340,7 +353,7 @@ Partial Public Class frmListNetPosition
         Public Const STRIKE_PRICE As String = "STRIKE_PRICE"
         Public Const SYMBOL As String = "SYMBOL"
         Public Shared So50 As Object
-        Public Const TILD As String = "TILD"
+        Public Const TILD As String = "~"
         Public Const TOKEN_NO As String = "TOKEN_NO"
         Public Const TRENDET As String = "TRENDET"
         Public Const TRENDET_VAL As String = "TRENDET_VAL"
@@ -350,14 +363,17 @@ Partial Public Class frmListNetPosition
         Public Const USR_DEFINED_STRATEGY_ID As String = "USR_DEFINED_STRATEGY_ID"
         Public Const WEEKLY_EXPIRY As String = "WEEKLY_EXPIRY"
         Public Const YOO_REF_NO As String = "YOO_REF_NO"
-        Public Const ZERO As String = "ZERO"
+        Public Const ZERO As String = "0"
     End Class
 
     Friend NotInheritable Class FileAndFolderAndDomain
         Public Const ENCF_FILE_NOT_FOUND As String = "ENCF_FILE_NOT_FOUND"
     End Class
 
-    Friend FnClFNb As Object
+    ''' <summary>A text of the string table; a fixed placeholder made from its name.</summary>
+    Private Function FnClFNb() As String
+        Return "FnClFNb"
+    End Function
 
     Friend NotInheritable Class GUIMsgStr
         Public Const NO4SCRNCFG As String = "NO4SCRNCFG"
@@ -388,8 +404,9 @@ Partial Public Class frmListNetPosition
         Return spActivateColorConfig
     End Function
 
-    Private Function GetCustomResourceString(ParamArray ByVal args() As Object) As Object
-        Return Nothing
+    ''' <summary>The window's text of a name; each is a placeholder made from its name.</summary>
+    Private Function GetCustomResourceString(ByVal pstrName As String) As String
+        Return pstrName
     End Function
 
     ''' <summary>The form's list, under the name this code calls.</summary>
@@ -418,10 +435,10 @@ Partial Public Class frmListNetPosition
     End Sub
 
     Friend NotInheritable Class GlobalConstants
-        Public Shared EmptyString As Object
+        Public Const EmptyString As String = ""
         Public Const FontName As String = "Microsoft Sans Serif"
-        Public Shared FormNameNetPosition As Object
-        Public Shared FormNetPositionName As Object
+        Public Const FormNameNetPosition As String = "frmListNetPosition"
+        Public Const FormNetPositionName As String = "Net Position"
     End Class
 
     Friend NotInheritable Class GlobalVariables
@@ -483,20 +500,20 @@ Partial Public Class frmListNetPosition
     End Class
 
     Friend NotInheritable Class MsgType_Active
-        Public Shared ColumnNameNetQty As Object
-        Public Shared Intraday As Object
-        Public Shared PositionListEmpty As Object
-        Public Shared PositionListEmptyForPartialExit As Object
-        Public Shared PositionListModifyOrderConfirmation As Object
-        Public Shared PositionListSquareOffConfirmation As Object
-        Public Shared ProductTypeColumnName As Object
-        Public Shared SelectOnlyOnePositionPartialExit As Object
-        Public Shared SelectPositionModify As Object
-        Public Shared SquareOffOrder As Object
-        Public Shared TradingSymbolHeader As Object
-        Public Shared msgPositionModifyEmptyList As Object
-        Public Shared msgPositionModifyOrder As Object
-        Public Shared requestKey As Object
+        Public Const ColumnNameNetQty As String = "ColumnNameNetQty"
+        Public Const Intraday As String = "Intraday"
+        Public Const PositionListEmpty As String = "PositionListEmpty"
+        Public Const PositionListEmptyForPartialExit As String = "PositionListEmptyForPartialExit"
+        Public Const PositionListModifyOrderConfirmation As String = "PositionListModifyOrderConfirmation"
+        Public Const PositionListSquareOffConfirmation As String = "PositionListSquareOffConfirmation"
+        Public Const ProductTypeColumnName As String = "ProductTypeColumnName"
+        Public Const SelectOnlyOnePositionPartialExit As String = "SelectOnlyOnePositionPartialExit"
+        Public Const SelectPositionModify As String = "SelectPositionModify"
+        Public Const SquareOffOrder As String = "SquareOffOrder"
+        Public Const TradingSymbolHeader As String = "TradingSymbolHeader"
+        Public Const msgPositionModifyEmptyList As String = "msgPositionModifyEmptyList"
+        Public Const msgPositionModifyOrder As String = "msgPositionModifyOrder"
+        Public Const requestKey As String = "requestKey"
     End Class
 
     Friend NotInheritable Class MyLoginConfiguration
@@ -540,9 +557,10 @@ Partial Public Class frmListNetPosition
 
     Friend Const NOT_APPLICABLE_NUMBER As String = "NOT_APPLICABLE_NUMBER"
 
-    Friend Const NOT_APPLICABLE_STRING As String = "NOT_APPLICABLE_STRING"
+    ''' <summary>The search control's text for a field that does not apply.</summary>
+    Friend Const NOT_APPLICABLE_STRING As String = "NA"
 
-    Friend Const NOT_APPLICABLE_STRING_UPPER As String = "NOT_APPLICABLE_STRING_UPPER"
+    Friend Const NOT_APPLICABLE_STRING_UPPER As String = "NA"
 
     Friend Const OPEN_ORDERMODE_AOO As String = "OPEN_ORDERMODE_AOO"
 
@@ -561,7 +579,7 @@ Partial Public Class frmListNetPosition
         Public Shared Function QueryStringsFromResourceManager(ParamArray ByVal args() As Object) As Object
             Return Nothing
         End Function
-        Public Const STRING_EMPTY As String = "STRING_EMPTY"
+        Public Const STRING_EMPTY As String = ""
     End Class
 
     Friend NotInheritable Class QueueTables
@@ -584,22 +602,27 @@ Partial Public Class frmListNetPosition
         ListNetPositions(False, True, True, "", "", "", Nothing, "")
     End Sub
 
-    Private Function RefreshNetPositions(ParamArray ByVal args() As Object) As Object
-        Return Nothing
-    End Function
+    ''' <summary>Lists the positions again with the filter the controls hold.</summary>
+    Private Sub RefreshNetPositions()
+        ListNetPositions(False, True, True, "", "", "", Nothing, "")
+    End Sub
 
     Friend NotInheritable Class Renmerioglobal
-        Public Shared ProcessAutoLogout As Object
-        Public Shared ServerRunTilEODSession As Object
+        Public Shared ProcessAutoLogout As Boolean
+        Public Shared ServerRunTilEODSession As Boolean
         Public Shared g_bIsDesktopMode As Boolean
         Public Shared g_bSendViaOrderServer As Boolean
-        Public Shared g_blnEnableEvents As Object
-        Public Shared g_blnSessionLogout As Object
+        Public Shared g_blnEnableEvents As Boolean
+        Public Shared g_blnSessionLogout As Boolean
         Public Shared g_clsObjExchDef As Object
-        Public Shared g_fmActiveForms As Object
-        Public Shared g_mainWindow As Object
-        Public Shared g_maps As Object
-        Public Shared m_blnSquareOffConfirmation As Object
+        Public Shared g_fmActiveForms As New List(Of Form)
+        Public Shared ReadOnly Property g_mainWindow As frmMDI
+            Get
+                Return Global.큕.Globals.MainForm
+            End Get
+        End Property
+        Public Shared m_blnSquareOffConfirmation As Boolean
+        Public Shared g_maps As New g_maps
     End Class
 
     Private Function ResetParameters(ParamArray ByVal args() As Object) As Object
@@ -725,10 +748,6 @@ Partial Public Class frmListNetPosition
         Return Nothing
     End Function
 
-    Friend NotInheritable Class UserInfo
-        Public Shared UserId As Object
-    End Class
-
     Friend Const UserMessage As String = "UserMessage"
 
     Friend NotInheritable Class UserPrefValue
@@ -756,7 +775,7 @@ Partial Public Class frmListNetPosition
         Return Nothing
     End Function
 
-    Friend _currentSymbol As Object
+    Friend _currentSymbol As String = "_currentSymbol"
 
     Private Function _getHeaderData(ParamArray ByVal args() As Object) As Object
         Return Nothing
@@ -770,21 +789,21 @@ Partial Public Class frmListNetPosition
         Return Nothing
     End Function
 
-    Friend adversitySign As Object
+    Friend adversitySign As String = "adversitySign"
 
-    Friend adversitycompare As Object
+    Friend adversitycompare As String = "adversitycompare"
 
-    Friend adversityend As Object
+    Friend adversityend As String = "adversityend"
 
-    Friend adversityparameter As Object
+    Friend adversityparameter As String = "adversityparameter"
 
-    Friend adversitypercentage As Object
+    Friend adversitypercentage As String = "adversitypercentage"
 
-    Friend adversitystar As Object
+    Friend adversitystar As String = "adversitystar"
 
-    Friend adversitystarend As Object
+    Friend adversitystarend As String = "adversitystarend"
 
-    Friend adversitysuffix As Object
+    Friend adversitysuffix As String = "adversitysuffix"
 
     Friend blnNetPositionActivated As Boolean
 
@@ -841,9 +860,9 @@ Partial Public Class frmListNetPosition
         End Get
     End Property
 
-    Friend defaultStr As Object
+    Friend defaultStr As String = "defaultStr"
 
-    Friend failure As Object
+    Friend failure As String = "failure"
 
     Friend flgFromColumnResize As Boolean
 
@@ -861,20 +880,55 @@ Partial Public Class frmListNetPosition
 
     Friend g_isNetPosition As Boolean
 
-    Friend g_maps As Object
+    Friend NotInheritable Class g_maps
+        Public Shared Function DisplayMessage(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+        ''' <summary>Sends a request to the application server and returns its reply.</summary>
+        Public Shared Function QuerySendRequest(ByVal pstrServlet As String, ByVal pstrParameters() As String, ByVal pstrValues() As String, ByVal pblnSecure As Boolean, ByVal pobjDelegate As [Delegate], ByVal pblnIsOrderBook As Boolean, ByVal pstrOrderNumber As String) As String
+            Return modMDI.GetDataFromServer(pstrServlet, pstrParameters, pstrValues, pblnSecure, pobjDelegate, pblnIsOrderBook, pstrOrderNumber)
+        End Function
+        ''' <summary>Sends an order request to the application server and returns its reply.</summary>
+        Public Shared Function SendOrderRequest(ByVal pstrServlet As String, ByVal pstrParameters() As String, ByVal pstrValues() As String, ByVal pblnSecure As Boolean, ByVal pobjDelegate As [Delegate], ByVal pblnIsOrderBook As Boolean, ByVal pstrOrderNumber As String) As String
+            Return modMDI.GetDataFromServer(pstrServlet, pstrParameters, pstrValues, pblnSecure, pobjDelegate, pblnIsOrderBook, pstrOrderNumber)
+        End Function
+        Public Shared Function ActivateWindow(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Shared Function ChangeSearchOptionSR(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
 
     Friend g_strApplicationPath As String
 
+    ''' <summary>The session under this name: the user and the orders, trades and positions databases are the program's own.</summary>
     Friend NotInheritable Class globalsub
         Public Shared IsConsolHeaderDisplay As Boolean
         Public Shared IsFullHeaderDisplay As Boolean
         Public Shared NSEFOIsEntitled As Boolean
         Public Shared mblnIsLogClkSeg As Boolean
-        Public Shared mobjPendingOrderSQLite As SqlClient.SqlConnection
+        Public Shared ReadOnly Property mobjPendingOrderSQLite As SqlClient.SqlConnection
+            Get
+                Return Global.큕.Globals.gconOrders
+            End Get
+        End Property
         Public Shared mobjTempTradeQueueSQLite As Object
-        Public Shared mobjTempTradeSQLite As SqlClient.SqlConnection
-        Public Shared netPositionsDb As SqlClient.SqlConnection
-        Public Shared objUserPreference As Object
+        Public Shared ReadOnly Property mobjTempTradeSQLite As SqlClient.SqlConnection
+            Get
+                Return Global.큕.Globals.gconTrades
+            End Get
+        End Property
+        Public Shared ReadOnly Property netPositionsDb As SqlClient.SqlConnection
+            Get
+                Return Global.큕.Globals.gconPositions
+            End Get
+        End Property
+        Public Shared ReadOnly Property objUserPreference As Utilities.UtilitiesHelper.UtilityLoginDetails
+            Get
+                Return Global.큕.Globals.gobjLoginDetails
+            End Get
+        End Property
         Public Shared Function CheckWhetherRespinserequired(ParamArray ByVal args() As Object) As Boolean
             Return False
         End Function
@@ -907,7 +961,7 @@ Partial Public Class frmListNetPosition
         End Get
     End Property
 
-    Friend loading As Object
+    Friend WithEvents loading As New System.Windows.Forms.Timer
 
     ''' <summary>The form's list, under the name this code uses.</summary>
     Private ReadOnly Property lstVIEWLIST As InheritedList.InheritedVirtualListfast
@@ -930,7 +984,7 @@ Partial Public Class frmListNetPosition
         End Get
     End Property
 
-    Friend m_timerSymRefresh As Object
+    Friend WithEvents m_timerSymRefresh As New System.Windows.Forms.Timer
 
     Friend mdblBuy_Excercise_Amount As Double
 
@@ -1004,9 +1058,15 @@ Partial Public Class frmListNetPosition
         End Get
     End Property
 
-    Friend objScriptMaster As Object
+    ''' <summary>The program's scrip master under this name.</summary>
+    Friend NotInheritable Class objScriptMaster
+        Public Shared ReadOnly Property ScriptDetails As Utilities.UtilitiesHelper.UtilityScript
+            Get
+                Return Global.큕.Globals.gobjScriptMaster
+            End Get
+        End Property
+    End Class
 
-    Friend objUserBean As Object
 
     ''' <summary>The form's list, under the name this code uses.</summary>
     Private ReadOnly Property olvListNetPosition As InheritedList.InheritedVirtualListfast
@@ -1017,13 +1077,16 @@ Partial Public Class frmListNetPosition
 
     Friend WithEvents pnlViewBy As New GUI.cmpPanel
 
-    Friend rm As Object
+    ''' <summary>The window's texts by name; each is a placeholder made from its name.</summary>
+    Friend NotInheritable Class rm
+        Public Shared Function GetString(ByVal pstrName As String) As String
+            Return pstrName
+        End Function
+    End Class
 
     Friend scriptConn As Object
 
-    Friend star As Object
-
-    Friend strApplicationName As String
+    Friend star As String = "star"
 
     Friend strInsertIntoOrderBookMDS As String
 
@@ -1031,9 +1094,23 @@ Partial Public Class frmListNetPosition
 
     Friend WithEvents tsslNetMTMPL As New System.Windows.Forms.ToolStripStatusLabel
 
-    Friend utilitiesModule As Object
+    Friend NotInheritable Class utilitiesModule
+        Public Shared Function GetMessageConnection(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Shared Function GetUtilities(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Shared Function SendOrder(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Shared LoginValues As Object
+        Public Shared RequestType As Object
+        Public Shared ShowBoth As Object
+        Public Shared SocketData As Object
+    End Class
 
-    Friend value_EXCHANGE_EMPTY As Object
+    Friend value_EXCHANGE_EMPTY As String = "value_EXCHANGE_EMPTY"
 
     ''' <summary>The form's list, under the name this code uses.</summary>
     Private ReadOnly Property vstlListNetPosition As InheritedList.InheritedVirtualListfast
@@ -1042,42 +1119,29 @@ Partial Public Class frmListNetPosition
         End Get
     End Property
 
-    Private Function 퀐(ParamArray ByVal args() As Object) As Object
-        Return Nothing
-    End Function
+    ''' <summary>The panels of the status strip, under the names the window's code reads them by.</summary>
+    Private ReadOnly Property 퀐 As New ToolStripStatusLabel
 
-    Private Function 퀭(ParamArray ByVal args() As Object) As Object
-        Return Nothing
-    End Function
+    Private ReadOnly Property 퀭 As New ToolStripStatusLabel
 
     ''' <summary>The form's list, under the name this code calls.</summary>
     Private Function 퀯() As InheritedList.InheritedVirtualListfast
         Return NetPositionList
     End Function
 
-    Private Function 퀲(ParamArray ByVal args() As Object) As Object
-        Return Nothing
-    End Function
+    Private ReadOnly Property 퀲 As New ToolStripStatusLabel
 
-    Private Function 퀵(ParamArray ByVal args() As Object) As Object
-        Return Nothing
-    End Function
+    Private ReadOnly Property 퀵 As New ToolStripStatusLabel
 
-    Private Function 큃(ParamArray ByVal args() As Object) As Object
-        Return Nothing
-    End Function
+    Private ReadOnly Property 큃 As New ToolStripStatusLabel
 
     Private Function 큕(ParamArray ByVal args() As Object) As Object
         Return Nothing
     End Function
 
-    Private Function 큲(ParamArray ByVal args() As Object) As Object
-        Return Nothing
-    End Function
+    Private ReadOnly Property 큲 As New ToolStripStatusLabel
 
-    Private Function 큺(ParamArray ByVal args() As Object) As Object
-        Return Nothing
-    End Function
+    Private ReadOnly Property 큺 As New ToolStripStatusLabel
 
 End Class
 

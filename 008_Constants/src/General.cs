@@ -1255,11 +1255,11 @@ namespace Constants
         /// <summary>An index value (the direct feed's code).</summary>
         public const String MESSAGE_INDEX_TEXT = "72";
         /// <summary>
-        /// The interactive streams: the order and trade records that follow code 75 (the codes
-        /// the order and trade books are turned into), and the net position records of code 82.
+        /// The order stream's code as the local store's message reader knows it (the trade
+        /// stream's is beside the order books' constants), and the net position records' code 82
+        /// that the net position book is turned into.
         /// </summary>
-        public const String MESSAGE_ORDER_STREAM = "2073";
-        public const String MESSAGE_TRADE_STREAM = "2222";
+        public const String MESSAGE_ORDER_STREAM = "O";
         public const String MESSAGE_MARGIN_POSITION = "82";
         /// <summary>Codes the code names no value for: each stands for itself.</summary>
         public const String MESSAGE_LOGOUT_TEXT = "MESSAGE_LOGOUT_TEXT";

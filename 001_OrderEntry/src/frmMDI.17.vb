@@ -115,7 +115,7 @@ Partial Public Class frmMDI
                 End If
             End If
         Else   ''DB Does not exists and Return false.
-            MyMessage.Show(constNoDatabaseError, gobjMDI, constMessageError, CustomDialogIcons.Information)
+            MyMessage.Show(constNoDatabaseError, gobjMDI.Text, constMessageError, CustomDialogIcons.Information)
             LogOut(3, EMPTY_STRING, True)
         End If
 
@@ -332,12 +332,12 @@ Partial Public Class frmMDI
     Private Sub CheckForUpgrade(ByVal e As KeyEventArgs)
         If CDbl(gstrLatestVersion) > CDbl(constCurrentVersion) Then
 
-            If (MyMessage.Show(constNoLatestVersionAvailWantToUpgrade, gobjMDI, Text, CustomDialogButtons.Yes_No, CustomDialogIcons.Question) = CustomDialogResults.No) Then
+            If (MyMessage.Show(constNoLatestVersionAvailWantToUpgrade, gobjMDI.Text, Text, CustomDialogButtons.Yes_No, CustomDialogIcons.Question) = CustomDialogResults.No) Then
                 Exit Sub
             End If
             UpgradeVersion()
         Else
-            MyMessage.Show(constNoLatestVersionAvailToUpgrade, gobjMDI, constMessageInformation, CustomDialogIcons.Information)
+            MyMessage.Show(constNoLatestVersionAvailToUpgrade, gobjMDI.Text, constMessageInformation, CustomDialogIcons.Information)
         End If
     End Sub
 

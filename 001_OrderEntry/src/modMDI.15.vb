@@ -163,7 +163,7 @@ Friend Module modMDI
                 End If
             Next
         Catch ex As Exception
-            MyMessage.Show(ex.Message.ToString, "Tooltip")
+            MyMessage.Show(ex.Message.ToString, "Tooltip", "", CustomDialogIcons.Information)
         End Try
     End Sub
 

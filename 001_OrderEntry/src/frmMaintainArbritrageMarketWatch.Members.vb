@@ -7,7 +7,13 @@ Partial Class frmMaintainArbritrageMarketWatch
 
     Friend Const BLANK_STRING As String = ""
 
-    Friend callXMLServerAndGetData As Object() = New Object(99) {}
+    ''' <summary>
+    ''' Sends a request to a servlet of the application server and returns its reply: the main
+    ''' window's GetDataFromServer, under the name this window calls it by.
+    ''' </summary>
+    Friend Function callXMLServerAndGetData(ByVal pstrServlet As String, ByVal pstrParameters() As String, ByVal pstrValues() As String, Optional ByVal pblnSecure As Boolean = False, Optional ByVal pobjDelegate As [Delegate] = Nothing, Optional ByVal pblnIsOrderBook As Boolean = False, Optional ByVal pstrOrderNumber As String = "") As String
+        Return modMDI.GetDataFromServer(pstrServlet, pstrParameters, pstrValues, pblnSecure, pobjDelegate, pblnIsOrderBook, pstrOrderNumber)
+    End Function
 
     Friend clsutilli As Object
 
@@ -33,11 +39,13 @@ Partial Class frmMaintainArbritrageMarketWatch
 
     Friend isLocalDB As Boolean
 
-    Friend WithEvents lblCall As New GUI.cmpLabel
+    ''' <summary>The name stem of the legs' caption labels.</summary>
+    Friend Const lblCall As String = "lblCall"
 
     Friend Const LegBase As String = "LegBase"
 
-    Friend WithEvents lvwFormulaColumnsBase As New ListView
+    ''' <summary>The name stem of the legs' formula column lists.</summary>
+    Friend Const lvwFormulaColumnsBase As String = "lvwFormulaColumnsBase"
 
     Friend Const MarketWatchNameCannotBeBlank As String = ""
 
@@ -70,7 +78,8 @@ Partial Class frmMaintainArbritrageMarketWatch
 
     Friend toMarket As Object
 
-    Friend WithEvents txtNoOfLegsBase As New GUI.cmpTextbox
+    ''' <summary>The name of the leg count box.</summary>
+    Friend Const txtNoOfLegsBase As String = "txtNoOfLegsBase"
 
     Friend UserMarketWatchCollection As New ArrayList
 

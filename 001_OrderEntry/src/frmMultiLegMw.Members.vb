@@ -13,7 +13,12 @@ Partial Class frmMultiLegMW
 
     Friend AddRowToGrid As Object() = New Object(99) {}
 
-    Friend WithEvents AddScrip As New GUI.cmpTextbox
+    ''' <summary>The scrip add window that the market watches share.</summary>
+    Friend ReadOnly Property AddScrip As frmScripAddNew
+        Get
+            Return gfrmScripAddNew
+        End Get
+    End Property
 
     Friend Const APPLICATION_FORMULA_COL As String = "APPLICATION_FORMULA_COL"
 
@@ -69,7 +74,13 @@ Partial Class frmMultiLegMW
 
     Friend BroadcastListener As Object
 
-    Friend BroadcastMessage As Object() = New Object(99) {}
+    ''' <summary>
+    ''' Sends a request to a servlet of the application server and returns its reply: the main
+    ''' window's GetDataFromServer, under the name this window calls it by.
+    ''' </summary>
+    Friend Function BroadcastMessage(ByVal pstrServlet As String, ByVal pstrParameters() As String, ByVal pstrValues() As String, Optional ByVal pblnSecure As Boolean = False, Optional ByVal pobjDelegate As [Delegate] = Nothing, Optional ByVal pblnIsOrderBook As Boolean = False, Optional ByVal pstrOrderNumber As String = "") As String
+        Return modMDI.GetDataFromServer(pstrServlet, pstrParameters, pstrValues, pblnSecure, pobjDelegate, pblnIsOrderBook, pstrOrderNumber)
+    End Function
 
     Friend Const BUY_CALL As String = "BUY_CALL"
 
@@ -461,7 +472,8 @@ Partial Class frmMultiLegMW
 
     Friend Const LIMIT1 As String = "LIMIT1"
 
-    Friend Shared listFrmMultiLeg As Object() = New Object(99) {}
+    ''' <summary>The open multi-leg market watches.</summary>
+    Friend Shared listFrmMultiLeg As New List(Of frmMultiLegMW)
 
     Friend Sub LoadBackOfficeSymbol(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
     End Sub
@@ -476,7 +488,8 @@ Partial Class frmMultiLegMW
 
     Friend Const LOC_SCRIP_EXISTS As String = "LOC_SCRIP_EXISTS"
 
-    Friend Const LocalDbCollection As String = "LocalDbCollection"
+    ''' <summary>The user's own database, where the watch's tokens are kept.</summary>
+    Friend LocalDbCollection As Finisar.SQLite.SQLiteConnection
 
     Friend NotInheritable Class Login
         Public Const UserId As String = "UserId"
@@ -507,7 +520,8 @@ Partial Class frmMultiLegMW
 
     Friend mdichildActive As Object
 
-    Friend mdictSymbolSearch As Object() = New Object(99) {}
+    ''' <summary>The scrips found by symbol, by key.</summary>
+    Friend mdictSymbolSearch As New Dictionary(Of String, Object)
 
     Friend mdishares As New Hashtable
 
@@ -523,7 +537,8 @@ Partial Class frmMultiLegMW
         Public Shared strSLBMWMessage As Object
     End Class
 
-    Friend mFOMultiMktWatches As Object() = New Object(99) {}
+    ''' <summary>The open futures and options multi-leg watches.</summary>
+    Friend mFOMultiMktWatches As New ArrayList
 
     Friend mfrmActiveMultiLegMW As Object
 
@@ -718,7 +733,7 @@ Partial Class frmMultiLegMW
     Friend Sub OpenDefaultBrowser(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
     End Sub
 
-    Friend OpenFileDialogImport As Object
+    Friend WithEvents OpenFileDialogImport As New OpenFileDialog
 
     Friend Sub OpenMWInExcelAPI(Optional ByVal p1 As Object = Nothing)
     End Sub
@@ -747,7 +762,13 @@ Partial Class frmMultiLegMW
 
     Friend Const REQUEST_TOKEN_PROPERTY As String = "REQUEST_TOKEN_PROPERTY"
 
-    Friend RequestStoreInBackOffice As Object() = New Object(99) {}
+    ''' <summary>
+    ''' Sends a request to a servlet of the application server and returns its reply: the main
+    ''' window's GetDataFromServer, under the name this window calls it by.
+    ''' </summary>
+    Friend Function RequestStoreInBackOffice(ByVal pstrServlet As String, ByVal pstrParameters() As String, ByVal pstrValues() As String, Optional ByVal pblnSecure As Boolean = False, Optional ByVal pobjDelegate As [Delegate] = Nothing, Optional ByVal pblnIsOrderBook As Boolean = False, Optional ByVal pstrOrderNumber As String = "") As String
+        Return modMDI.GetDataFromServer(pstrServlet, pstrParameters, pstrValues, pblnSecure, pobjDelegate, pblnIsOrderBook, pstrOrderNumber)
+    End Function
 
     Friend Const RESPONSE_DELIMITER As String = "RESPONSE_DELIMITER"
 
@@ -786,8 +807,12 @@ Partial Class frmMultiLegMW
         Return Nothing
     End Function
 
-    Friend Function SendData(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing, Optional ByVal p4 As Object = Nothing, Optional ByVal p5 As Object = Nothing, Optional ByVal p6 As Object = Nothing, Optional ByVal p7 As Object = Nothing) As Object
-        Return Nothing
+    ''' <summary>
+    ''' Sends a request to a servlet of the application server and returns its reply: the main
+    ''' window's GetDataFromServer, under the name this window calls it by.
+    ''' </summary>
+    Friend Function SendData(ByVal pstrServlet As String, ByVal pstrParameters() As String, ByVal pstrValues() As String, Optional ByVal pblnSecure As Boolean = False, Optional ByVal pobjDelegate As [Delegate] = Nothing, Optional ByVal pblnIsOrderBook As Boolean = False, Optional ByVal pstrOrderNumber As String = "") As String
+        Return modMDI.GetDataFromServer(pstrServlet, pstrParameters, pstrValues, pblnSecure, pobjDelegate, pblnIsOrderBook, pstrOrderNumber)
     End Function
 
     Friend Function SendInfoOnRowAdd(Optional ByVal p1 As Object = Nothing) As Object
@@ -866,12 +891,21 @@ Partial Class frmMultiLegMW
 
     Friend userMessages As Object
 
-    Friend Const UserSettingsTable As String = "UserSettingsTable"
+    ''' <summary>The user's settings database.</summary>
+    Friend UserSettingsTable As Finisar.SQLite.SQLiteConnection
 
     Friend Const UseSQLforUserSettings As String = "UseSQLforUserSettings"
 
     Friend NotInheritable Class Workspace
         Public Const UserConfigurationFilePath As String = "UserConfigurationFilePath"
     End Class
+
+    ''' <summary>The selected row's scrip, as the current-cell handler reads it for the order windows.</summary>
+    Friend mstrExchange As String = String.Empty
+    Friend mstrInstrumentType As String = String.Empty
+    Friend mstrSeries As String = String.Empty
+    Friend mstrOptionType As String = String.Empty
+
+    Friend Const SPACE As String = " "
 
 End Class

@@ -716,8 +716,29 @@ Partial Public Class frmMDI
     Private IsOwnOrdersFiltered As Boolean
     Private IsKeyMappingSuspended As Boolean
     Private MdiWindowListStrip As Object
-    Private LocalDatabaseUser As Object
-    Private LocalDatabaseOption As Object
+    ''' <summary>
+    ''' What the window that copies the server's market watches into the local database is given:
+    ''' the number of the user's market watches (which it updates), their most, and the request
+    ''' object.
+    ''' </summary>
+    Private Property LocalDatabase As Integer
+        Get
+            Return 큕.Globals.gintMarketWatchCount
+        End Get
+        Set(ByVal value As Integer)
+            큕.Globals.gintMarketWatchCount = value
+        End Set
+    End Property
+    Private ReadOnly Property LocalDatabaseUser As Integer
+        Get
+            Return 큕.Globals.gintMaxMarketWatch
+        End Get
+    End Property
+    Private ReadOnly Property LocalDatabaseOption As DataForStocks.GetDataForStocks
+        Get
+            Return gobjGetDataForStocks
+        End Get
+    End Property
     Private tsmMinimizeTicker As Object
     Private tsmMaximizeTicker As Object
     Private tsmlMaximizeTicker As Object

@@ -299,7 +299,6 @@ Partial Public Class frmMDI
     Private GetOrderEntryUserControl As Object
     Private MarketData As Object
     Private CurrentMarketWatch As Object
-    Private ClientMastersController As Object
     Private UCMarketWatch As Object
     Private ToolStripComboBox2 As Object
     Private UIValues As Object
@@ -886,7 +885,6 @@ Partial Public Class frmMDI
     Private ApplicationMutex As Object
     Private startupSetting As Object
     Private ApplicationBitmapImagePath As Object
-    Private frmDownloadClientMaster As Object
     Private speechEngine As System.Speech.Synthesis.SpeechSynthesizer
     Private messageTicker As Object
     Private stsMain As Object

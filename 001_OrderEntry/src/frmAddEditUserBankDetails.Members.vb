@@ -3,7 +3,21 @@
 ''' </summary>
 Partial Public Class frmAddEditUserBankDetails
 
-    Friend Const INIT As String = "INIT"
+    ''' <summary>The screen is built from its designer's layout when it is made.</summary>
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
+    ''' <summary>The initial value of the screen's id and boxes: empty.</summary>
+    Friend Const INIT As String = ""
+
+    ''' <summary>The values the screen reads under Constants: the initial value and its font.</summary>
+    Friend NotInheritable Class Constants
+        Public Const INIT As String = frmAddEditUserBankDetails.INIT
+        Friend NotInheritable Class CurrentFont
+            Public Const FontName As String = Global.Constants.CurrentFont.FONT_NAME
+        End Class
+    End Class
 
     Friend Shared objclsGnomeGlobal As Object
 
@@ -11,8 +25,7 @@ Partial Public Class frmAddEditUserBankDetails
 
     Friend Const REQUEST_INSERT_UPDATE_BANK_DETAILS As String = "REQUEST_INSERT_UPDATE_BANK_DETAILS"
 
-    Friend Shared Sub ROWSTATE(ByVal ParamArray args() As Object)
-    End Sub
+    Friend Const ROWSTATE As String = "ROWSTATE"
 
     Friend Const SUCCESS_FLAG As String = "SUCCESS_FLAG"
 

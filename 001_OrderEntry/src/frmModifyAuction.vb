@@ -192,7 +192,7 @@ Public Class frmModifyAuction
                 If dblPriceValue = 0 OrElse txtPriceDisplay.Text.Trim() = NULLSTRING Then
                     strResponse = INVALID_PRICE
                 Else
-                    strResponse = GetValue(URL_ADD_ORDER, strKey, strValue, False, Nothing, False, NULLSTRING)
+                    strResponse = GetValue(OrderConstants.URL_ADD_ORDER, strKey, strValue, False, Nothing, False, NULLSTRING)
                 End If
 
             Else

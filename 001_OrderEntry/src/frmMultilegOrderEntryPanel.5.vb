@@ -226,7 +226,7 @@ Partial Public Class frmMultilegOrderEntryPanel
                 ' or SELL_VALUE.
                 Dim strWrKey As String = CStr(pobjDerOrderInfo.ExchangeID) & SEMI_COLON & CStr(pobjDerOrderInfo.MarketID) & SEMI_COLON
 
-                If pobjDerOrderInfo.BuySellIndicator = BUY Then
+                If pobjDerOrderInfo.BuySellIndicator = General.BUY Then
 
                     strWrKey = strWrKey & BUY_VALUE
 
@@ -295,7 +295,7 @@ Partial Public Class frmMultilegOrderEntryPanel
                             arrValues(15) = CType(objMLOE.DisclosedVolume, TextBox).Text
 
                             arrValues(11) = CType(objMLOE.TxtPrice, TextBox).Text
-                            If objMLOE.BuySell = BUY Then
+                            If objMLOE.BuySell = General.BUY Then
                                 arrValues(14) = EnumBuySell.Buy
                             Else
                                 arrValues(14) = EnumBuySell.Sell
@@ -346,7 +346,7 @@ Partial Public Class frmMultilegOrderEntryPanel
                             arrValues(10 + j) = CType(objMLOE.Quantity, TextBox).Text
                             arrValues(15 + j) = CType(objMLOE.DisclosedVolume, TextBox).Text
                             arrValues(11 + j) = CType(objMLOE.TxtPrice, TextBox).Text
-                            If objMLOE.BuySell = BUY Then
+                            If objMLOE.BuySell = General.BUY Then
                                 arrValues(14 + j) = EnumBuySell.Buy
                             Else
                                 arrValues(14 + j) = EnumBuySell.Sell
@@ -427,7 +427,7 @@ Partial Public Class frmMultilegOrderEntryPanel
                             arrValues(10) = CType(objMLOE.Quantity, TextBox).Text
                             arrValues(15) = CType(objMLOE.DisclosedVolume, TextBox).Text
                             arrValues(11) = CType(objMLOE.TxtPrice, TextBox).Text
-                            If objMLOE.BuySell = BUY Then
+                            If objMLOE.BuySell = General.BUY Then
                                 arrValues(14) = EnumBuySell.Buy
                             Else
                                 arrValues(14) = EnumBuySell.Sell
@@ -480,7 +480,7 @@ Partial Public Class frmMultilegOrderEntryPanel
                             arrValues(10 + j) = CType(objMLOE.Quantity, TextBox).Text
                             arrValues(15 + j) = CType(objMLOE.DisclosedVolume, TextBox).Text
                             arrValues(11 + j) = CType(objMLOE.TxtPrice, TextBox).Text
-                            If objMLOE.BuySell = BUY Then
+                            If objMLOE.BuySell = General.BUY Then
                                 arrValues(14 + j) = EnumBuySell.Buy
                             Else
                                 arrValues(14 + j) = EnumBuySell.Sell

@@ -227,7 +227,7 @@ Partial Public Class frmQuoteOrderEntry : Inherits cmpForm
     Private Sub cmbMarketCondition_SelectionChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.KeyDown
         ' MARKET uses a duration and STARTEGY_BID uses a round count. Any other condition disables
         ' both.
-        If cmbMarketCondition.Text.Trim.ToUpper = MARKET.ToUpper Then
+        If cmbMarketCondition.Text.Trim.ToUpper = General.MARKET.ToUpper Then
             txtLimCount.Enabled = False
             txtLmtDuration.Enabled = True
         ElseIf cmbMarketCondition.Text.Trim.ToUpper = STARTEGY_BID.ToUpper Then
@@ -538,7 +538,7 @@ Partial Public Class frmQuoteOrderEntry : Inherits cmpForm
 
         If pstrFrequencyText.Trim.ToUpper = LIMIT.ToUpper Then
             Return 1
-        ElseIf pstrFrequencyText.Trim.ToUpper = MARKET.Trim.ToUpper Then
+        ElseIf pstrFrequencyText.Trim.ToUpper = General.MARKET.Trim.ToUpper Then
             Return 2
         ElseIf pstrFrequencyText.Trim.ToUpper = STARTEGY_BID.Trim.ToUpper Then
             Return 3
@@ -553,7 +553,7 @@ Partial Public Class frmQuoteOrderEntry : Inherits cmpForm
         If pintFrequencyID = 1 Then
             Return LIMIT
         ElseIf pintFrequencyID = 2 Then
-            Return MARKET
+            Return General.MARKET
         ElseIf pintFrequencyID = 3 Then
             Return STARTEGY_BID
         Else

@@ -1,7 +1,7 @@
 namespace Constants
 {
     /// <summary>
-    /// The order constants that the main program's order books (the bulk order modification book)
+    /// The order constants that the main program's order books (the bulk order modification book, the order book, the key map view)
     /// read and the class does not hold: each is a placeholder text made from its own name.
     /// </summary>
     public partial class OrderConstants
@@ -15,6 +15,12 @@ namespace Constants
         public static string NO_SELECTION = nameof(NO_SELECTION);
         public static string SEARCH = nameof(SEARCH);
         public static string SEARCH_FINISHED_AT = nameof(SEARCH_FINISHED_AT);
+        public static string OE_APPOWNEDLOT = nameof(OE_APPOWNEDLOT);
+        // The pro-client indicator of an order row is General's; the other indicator and the
+        // client type of a pro order are placeholders.
+        public static string PRO_VALUE = General.PRO_VALUE;
+        public static string NO_PRO_VALUE = nameof(NO_PRO_VALUE);
+        public static string CL = nameof(CL);
     }
 
     /// <summary>The order servlet and field names of the bulk order modification book.</summary>

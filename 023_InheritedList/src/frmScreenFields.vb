@@ -129,4 +129,16 @@ Public Class frmScreenFields
         End Try
     End Function
 
+    ''' <summary>
+    ''' A server reply laid out in the user's fields of a screen. With pblnFetchNSaveToZALRORO the
+    ''' settings kept on the SQL Server (LocalDb.ScreenSQL) lay it out; the local settings store has
+    ''' no such layout, so otherwise the reply stays as it came.
+    ''' </summary>
+    Public Shared Function ConvertResponseAsPerLocalSetting(ByVal pobjResponse As RecordHelper, ByVal plngUserId As Long, ByVal plngScreenId As Long, ByVal pblnFetchNSaveToZALRORO As Boolean) As String
+        If Not pblnFetchNSaveToZALRORO Then Return pobjResponse.GetActualData()
+        Dim lobjScreen As New LocalDb.ScreenSQL(plngUserId, CInt(plngScreenId), Nothing, Nothing)
+        lobjScreen.ProcessHeaderData(String.Empty, pobjResponse)
+        Return lobjScreen.FullData
+    End Function
+
 End Class

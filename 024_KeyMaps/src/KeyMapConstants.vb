@@ -61,6 +61,8 @@ Public Class KeyMapConstants
     Public Shared ReadOnly DayPL As String = "DayPL"
     Public Shared ReadOnly DayM2M_NSE As String = "DayM2M_NSE"
     ''' <summary>Column names the lists are read by, and the kind of a modifying request.</summary>
+    Public Shared ReadOnly SYMBOL As String = "Symbol"
+    Public Shared ReadOnly SIDE As String = "Side"
     Public Shared ReadOnly SERIES As String = "Series"
     Public Shared ReadOnly INSTRUMENT_NAME As String = "Instrument Name"
     Public Shared ReadOnly INSTRUMENT_TYPE As String = "Instrument Type"

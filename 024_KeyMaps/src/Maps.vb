@@ -6,6 +6,8 @@ End Class
 ''' <summary>Column names the lists are read by.</summary>
 Public NotInheritable Class DictionaryColumns
     Public Shared ReadOnly InstrumentName As String = KeyMapConstants.INSTRUMENT_NAME
+    Public Shared ReadOnly Symbol As String = KeyMapConstants.SYMBOL
+    Public Shared ReadOnly Side As String = KeyMapConstants.SIDE
 End Class
 
 ''' <summary>Texts of the key-mapped windows: an empty text, the at-market strike and the separator of instrument keys.</summary>

@@ -66,6 +66,16 @@ Namespace GUI
             Dim lstrText As String = If(String.IsNullOrEmpty(pstrHeading), pstrMessage, pstrHeading & vbCrLf & vbCrLf & pstrMessage)
             MessageBox.Show(pobjOwner, lstrText, pstrCaption, MessageBoxButtons.OK, penmIcon)
         End Sub
+
+        ''' <summary>The colour as an HTML hex text, "#RRGGBB".</summary>
+        Public Shared Function ConvertColorToHex(ByVal pobjColor As Color) As String
+            Return "#" & pobjColor.R.ToString("X2") & pobjColor.G.ToString("X2") & pobjColor.B.ToString("X2")
+        End Function
+
+        ''' <summary>The text of a resource the program does not hold: a placeholder made from the member's name.</summary>
+        Public Shared Function GetResourceString() As String
+            Return NameOf(GetResourceString)
+        End Function
     End Class
 
 End Namespace

@@ -131,17 +131,17 @@ Partial Public Class BuySellCashControl
     Private Sub setBuySellDisplayImage()
         Dim strHexColor As String
         If m_CashOrderEntry.BuySellIndicator.ToUpper = Constants.General.BUY.ToUpper() Then
-            strHexColor = CommonFunctions.ConvertColorToHex(Me.btnBuySell.BackColor)
+            strHexColor = GUI.CommonFunctions.ConvertColorToHex(Me.btnBuySell.BackColor)
             If Not Me.BackColor.Name = strHexColor Then
                 Me.BackColor = ColorTranslator.FromHtml(strHexColor)
             End If
-            btnBuySell.Text = CommonFunctions.GetResourceString()
+            btnBuySell.Text = GUI.CommonFunctions.GetResourceString()
         ElseIf m_CashOrderEntry.BuySellIndicator.ToUpper() = Constants.General.SELL.ToUpper() Then
-            strHexColor = CommonFunctions.ConvertColorToHex(Me.btnBuySell.BackColor)
+            strHexColor = GUI.CommonFunctions.ConvertColorToHex(Me.btnBuySell.BackColor)
             If Not Me.BackColor.Name = Color.Red.Name Then
                 Me.BackColor = ColorTranslator.FromHtml(strHexColor)
             End If
-            btnBuySell.Text = CommonFunctions.GetResourceString()
+            btnBuySell.Text = GUI.CommonFunctions.GetResourceString()
         End If
     End Sub
 

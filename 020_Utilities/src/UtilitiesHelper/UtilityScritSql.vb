@@ -118,5 +118,54 @@ Namespace UtilitiesHelper
             Return Distinct(pintExchangeId, pintMarketId, "Name", "Name", "Symbol", pstrSymbol)
         End Function
 
+        ''' <summary>Opens the masters database on the SQL Server; True when it is open.</summary>
+        Public Function ConnectMasters() As Boolean
+            Try
+                Return mobjMastersConnection IsNot Nothing OrElse LocalDbUtilitySQL.OpenDatabase(mobjMastersConnection, Constants.General.DATABASE_MASTERS)
+            Catch ex As Exception
+                Logger.WriteLog("UtilityScritSql.ConnectMasters: " & ex.Message)
+                Return False
+            End Try
+        End Function
+
+        Public Sub DisConnectMasters()
+            If mobjMastersConnection IsNot Nothing Then
+                mobjMastersConnection.Close()
+                mobjMastersConnection = Nothing
+            End If
+            mobjFields = Nothing
+        End Sub
+
+        ''' <summary>Forgets the table and column names read so far; the look-ups read the tables themselves.</summary>
+        Public Sub InitializeCollections()
+            mobjFields = Nothing
+        End Sub
+
+        ''' <summary>Reads the table and column names of one exchange and market.</summary>
+        Public Sub Initialize(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer)
+            If Not ConnectMasters() Then Return
+            If mobjFields Is Nothing Then mobjFields = New MyContractFieldControllerSQL(mobjMastersConnection)
+            mobjFields.GetMyContractFieldNames(pintExchangeId, pintMarketId)
+        End Sub
+
+        ''' <summary>The servlets sent over the secure channel: the one list UtilityScript keeps.</summary>
+        Public ReadOnly Property SecureServlets() As Hashtable
+            Get
+                Return UtilityScript.GetInstance.SecureServlets
+            End Get
+        End Property
+
+        Public Shared Function GetActualStrikePrice(ByVal pstrStrikePrice As String, ByVal pintMarketId As Integer) As String
+            Return UtilityScript.GetActualStrikePrice(pstrStrikePrice, pintMarketId)
+        End Function
+
+        ''' <summary>The stored expiry date of a shown one, "0" when there is none.</summary>
+        Public Function GetLongExpiryDateForScript(ByVal pintExchangeId As Integer, ByVal pstrExpiryDate As String, ByVal pobjMarketId As Object) As String
+            If String.IsNullOrEmpty(pstrExpiryDate) Then Return "0"
+            Dim lstrDates() As String = Distinct(pintExchangeId, CInt(Val(pobjMarketId)), "ExpiryDate", "ExpiryDate", "DisplayExpiryDate", pstrExpiryDate.Trim)
+            If lstrDates.Length = 0 Then Return "0"
+            Return CStr(CLng(Val(lstrDates(0))))
+        End Function
+
     End Class
 End Namespace

@@ -108,11 +108,89 @@ Public Class CurrentMarketByPrice
             CurrentMarketBean.f_ExId & " INT, " & CurrentMarketBean.f_MarketId & " INT, " & CurrentMarketBean.f_UsId & " BIGINT, " &
             CurrentMarketBean.f_MarginPosition & " VARCHAR(30))", DATABASE_TRANSACTION, TABLE_CURRENT_MARKET_PRICE)
     End Function
+
+    ''' <summary>The key of a scrip in mobjLTPDataHash: token, exchange and market joined by hyphens, as the order windows look it up.</summary>
+    Private Shared Function GetLTPKey(ByVal pstrToken As String, ByVal pstrExchange As String, ByVal pstrMarket As String) As String
+        Return String.Join("-", pstrToken.Trim, pstrExchange.Trim, pstrMarket.Trim)
+    End Function
+
+    ''' <summary>
+    ''' The last traded and close price kept for a scrip; zeros when none has arrived. The windows hand
+    ''' in their price store (a connection, a path or a table) and mode flag; the prices are the ones
+    ''' kept here.
+    ''' </summary>
+    Public Shared Function GetLTP(ByVal pobjSource As Object, ByVal plngUserId As Long, ByVal pstrExchange As String, ByVal pstrMarket As String, ByVal pstrToken As String, ByVal pblnFlag As Boolean) As structLTPValues
+        Dim objValue As Object
+        SyncLock mobjLTPDataHash.SyncRoot
+            objValue = mobjLTPDataHash(GetLTPKey(pstrToken, pstrExchange, pstrMarket))
+        End SyncLock
+        If objValue Is Nothing Then Return New structLTPValues
+        Return CType(objValue, structLTPValues)
+    End Function
+
+    ''' <summary>
+    ''' Keeps the price of one broadcast split on "|": exchange in part 2, market in part 3, token in
+    ''' part 4, last traded price in part 8 and, when given, close price in part 47.
+    ''' </summary>
+    Public Sub SaveLTP_FromBroadCast(ByVal pobjSource As Object, ByVal plngUserId As Long, ByVal pstrValues() As String)
+        Dim objLTP As structLTPValues
+        objLTP.LTP = CDec(pstrValues(8))
+        If pstrValues.Length > 47 AndAlso Not String.IsNullOrWhiteSpace(pstrValues(47)) Then objLTP.ClosePrice = CDec(pstrValues(47))
+        SyncLock mobjLTPDataHash.SyncRoot
+            mobjLTPDataHash(GetLTPKey(pstrValues(4), pstrValues(2), pstrValues(3))) = objLTP
+        End SyncLock
+    End Sub
 End Class
 
 ''' <summary>The orders of the day as the local database sees them.</summary>
 Public Class Order
     ''' <summary>The server's trading date; day numbers of an order count from it.</summary>
     Public Shared SERVER_DATE As Date = Date.Today
+
+    ''' <summary>Opens the user's transaction database when the connection is not there yet; with pblnCheckTable also says whether the orders table exists.</summary>
+    Public Shared Function OpenTable(ByRef pobjConnection As SqlConnection, ByVal plngUserIdForConnection As Long, ByVal pstrAppPath As String, Optional ByVal pblnCheckTable As Boolean = False) As Boolean
+        Try
+            If pobjConnection Is Nothing Then LocalDbUtilitySQL.OpenUserSpecificDatabase(pobjConnection, plngUserIdForConnection, DATABASE_TRANSACTION, pstrAppPath)
+            Return Not pblnCheckTable OrElse (pobjConnection IsNot Nothing AndAlso LocalDbUtilitySQL.DoesTableExist(TABLE_ORDERS, pobjConnection))
+        Catch ex As Exception
+            Infrastructure.Logger.WriteLog("Error at Order.OpenTable: " & ex.Message)
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>The ids of the orders held in the local orders table, joined by commas.</summary>
+    Public Shared Function GetOrderIdsToBeDisplayed(ByRef pobjConnection As SqlConnection) As String
+        Dim lstrIds As New List(Of String)
+        Using objCommand As SqlCommand = pobjConnection.CreateCommand
+            objCommand.CommandText = "SELECT " & OrderBean.f_Id & " FROM " & TABLE_ORDERS
+            Using objReader As SqlDataReader = objCommand.ExecuteReader
+                While objReader.Read
+                    lstrIds.Add(CStr(objReader.GetValue(0)))
+                End While
+            End Using
+        End Using
+        Return String.Join(",", lstrIds)
+    End Function
+
+    ''' <summary>
+    ''' One order of the local orders table in the layout of the server's list replies: the status
+    ''' record (0, no message, row count), the column names, three empty header records, then the row.
+    ''' </summary>
+    Public Function GetPreEditOrderUsingOrderId(ByRef pobjConnection As SqlConnection, ByVal plngOrderId As Long) As String
+        Dim objTable As New DataTable
+        Using objCommand As SqlCommand = pobjConnection.CreateCommand
+            objCommand.CommandText = "SELECT * FROM " & TABLE_ORDERS & " WHERE " & OrderBean.f_Id & " = @Id"
+            objCommand.Parameters.AddWithValue("@Id", plngOrderId)
+            Using objAdapter As New SqlDataAdapter(objCommand)
+                objAdapter.Fill(objTable)
+            End Using
+        End Using
+        Dim lstrRecords As New List(Of String) From {"0||" & objTable.Rows.Count,
+            String.Join("|", objTable.Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName)), "", "", ""}
+        For Each objRow As DataRow In objTable.Rows
+            lstrRecords.Add(String.Join("|", objRow.ItemArray.Select(Function(v) Convert.ToString(v))))
+        Next
+        Return String.Join("~", lstrRecords)
+    End Function
 End Class
 End Namespace

@@ -36,6 +36,8 @@ public static class StringConstants
 	public const string EMPTY_STRING = "";
 	public const string ONE = "1";
 	public const string PIPE = "|";
+	// The separator of the parts of a contract key (id, exchange, market).
+	public const string KEY_SEPARATOR = Constants.General.SCRIP_DETAILS_KEY_SEPARATOR;
 	public const string APPLICATION_FONT_NAME = "Microsoft Sans Serif";
 	public const string APPLICATION_TITLE = "APPLICATION_TITLE";
 	public const string RESPONSE_ALERT = "RESPONSE_ALERT";

@@ -23,6 +23,17 @@ Public Class MultiLegMW
     Private mobjExcelSheet As Object
     Private mobjExcelApplication As Object
 
+    ''' <summary>Whether a symbol is shown in colour: the setting the rows (MWRef) follow.</summary>
+    Public Shared Property ShowSymbolColor As Boolean
+        Get
+            Return MWRef.ShowSymbolColor
+        End Get
+        Set(ByVal value As Boolean)
+            MWRef.ShowSymbolColor = value
+        End Set
+    End Property
+    ''' <summary>The milliseconds a scrip search waits after the last key, as the user set it.</summary>
+    Public Shared Property ScripSearchDuration As Integer
     Public mintSortableColumn As Int16 = -1
     Public WithEvents MwUpdateTimer As New Timer()
     Public Property CurRow As Integer = -1

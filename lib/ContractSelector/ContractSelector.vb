@@ -300,6 +300,13 @@ Namespace ContractSelector
                 CStr(mobjUtilityScip.GetLongExpiryDateForScript(mintExchangeId, ExpiryDate, mintMarketId)), ActualStrikePrice, OptionType)
         End Function
 
+        ''' <summary>The contract of the chosen parts, Nothing when the masters hold none.</summary>
+        Public ReadOnly Property CurrentContract() As IScript
+            Get
+                Return FindContract()
+            End Get
+        End Property
+
         ''' <summary>Finds the token of the chosen parts (0 when no contract has them) into NewToken and CurrentToken.</summary>
         Public Sub PopulateCurrentToken()
             Dim lobjContract As IScript = FindContract()

@@ -56,6 +56,18 @@ Namespace LoginBackOfficeIdControl
         ''' <summary>True puts a blank first entry in the list.</summary>
         Public Property BlankAllowInCombo As Boolean
 
+        Private mblnInOrderEntryPanel As Boolean
+        ''' <summary>True on an order screen, where the exchange's order entry account prefix is shown.</summary>
+        Public Property IS_INOrderEntryPanel As Boolean
+            Get
+                Return mblnInOrderEntryPanel
+            End Get
+            Set(ByVal value As Boolean)
+                mblnInOrderEntryPanel = value
+                ShowPrefix()
+            End Set
+        End Property
+
         Public Sub New()
             lblPrefix.AutoSize = True
             lblPrefix.Dock = DockStyle.Left
@@ -247,7 +259,7 @@ Namespace LoginBackOfficeIdControl
         End Sub
 
         Private Sub ShowPrefix()
-            Dim lstrPrefix As String = If(ShowOrderEntryAccountPrfix, OrderEntryAccountPrefix, If(mblnShowAccountPrefix, AccountPrefix, String.Empty))
+            Dim lstrPrefix As String = If(ShowOrderEntryAccountPrfix AndAlso mblnInOrderEntryPanel, OrderEntryAccountPrefix, If(mblnShowAccountPrefix, AccountPrefix, String.Empty))
             lblPrefix.Text = lstrPrefix
             lblPrefix.Visible = Not String.IsNullOrEmpty(lstrPrefix)
         End Sub

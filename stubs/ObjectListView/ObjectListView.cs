@@ -91,6 +91,12 @@ namespace FasTradeListview
         }
 
         public object RowObject { get; set; }
+
+        /// <summary>The cell of a column index, null past the row's cells.</summary>
+        public ListViewSubItem GetSubItem(int index)
+        {
+            return index >= 0 && index < SubItems.Count ? SubItems[index] : null;
+        }
     }
 
     /// <summary>Keeps the rows where a searchable column starts with (or contains) one of the texts.</summary>

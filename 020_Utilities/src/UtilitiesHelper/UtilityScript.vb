@@ -252,6 +252,13 @@ Namespace UtilitiesHelper
             Return GetScript(pintExchangeId, plngToken, pintMarketId)
         End Function
 
+        ''' <summary>The ZALVITRO equity contract of a scrip code (its token there), Nothing when none.</summary>
+        Public Function GetSecurityWithZalvitroScripCode(ByVal pstrScripCode As String) As IScript
+            Dim llngToken As Long
+            If pstrScripCode Is Nothing OrElse Not Long.TryParse(pstrScripCode.Trim, llngToken) Then Return Nothing
+            Return GetScript(Constants.General.EX_ZALVITRO_VALUE, llngToken, Constants.General.MKT_EQUITY_VALUE)
+        End Function
+
         ''' <summary>True when a script with these parts exists. Some callers pass one more, empty, argument.</summary>
         Public Function ValidateScript(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrInstrumentName As String, _
                                        ByVal pstrExpiryDate As String, ByVal pstrStrikePrice As String, ByVal pstrOptionType As String, _
@@ -620,6 +627,35 @@ Namespace UtilitiesHelper
                 Return Distinct(pintExchangeId, pintMarketId, lobjFields.DisplayExpiryDate, lobjFields.ExpiryDate, lobjConditions.ToArray)
             End If
             Return Distinct(pintExchangeId, pintMarketId, pstrColumn, pstrColumn, lobjConditions.ToArray)
+        End Function
+
+        ''' <summary>
+        ''' The repo contract of a security type, symbol, settlement type, tenure and maturity date (the
+        ''' stored number); an empty part is not compared, nor the repo type, which the masters do not
+        ''' hold. Nothing when none.
+        ''' </summary>
+        Public Function GetRepoScript(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrSecurityType As String, _
+                                      ByVal pstrSymbol As String, ByVal pstrSettlementType As String, ByVal pstrRepoType As String, _
+                                      ByVal pstrRepoTenure As String, ByVal plngMaturityDate As Long) As ContractBase
+            Dim lobjFields As MyContractFieldName = Fields(pintExchangeId, pintMarketId)
+            If lobjFields Is Nothing Then Return Nothing
+            Try
+                Dim lobjTable As DataTable = Query("SELECT *", lobjFields, Nothing, REPO_SECURITY_TYPE, NullIfEmpty(pstrSecurityType), _
+                    lobjFields.Symbol, NullIfEmpty(pstrSymbol), REPO_SETTLEMENT_TYPE, NullIfEmpty(pstrSettlementType), _
+                    REPO_TENURE, NullIfEmpty(pstrRepoTenure), lobjFields.ExpiryDate, If(plngMaturityDate = 0, Nothing, CObj(plngMaturityDate)))
+                If lobjTable.Rows.Count = 0 Then Return Nothing
+                Return TryCast(MakeScript(lobjTable.Rows(0), lobjFields, pintExchangeId, pintMarketId), ContractBase)
+            Catch ex As Exception
+                Logger.WriteLog("UtilityScript.GetRepoScript: " & ex.Message)
+                Return Nothing
+            End Try
+        End Function
+
+        ''' <summary>True when the repo contract of these parts exists.</summary>
+        Public Function ValidateRepoScript(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrSecurityType As String, _
+                                           ByVal pstrSymbol As String, ByVal pstrSettlementType As String, ByVal pstrRepoType As String, _
+                                           ByVal pstrRepoTenure As String, ByVal plngMaturityDate As Long) As Boolean
+            Return GetRepoScript(pintExchangeId, pintMarketId, pstrSecurityType, pstrSymbol, pstrSettlementType, pstrRepoType, pstrRepoTenure, plngMaturityDate) IsNot Nothing
         End Function
 
 #End Region

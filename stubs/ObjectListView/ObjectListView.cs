@@ -92,7 +92,7 @@ namespace FasTradeListview
 
         public object RowObject { get; set; }
 
-        /// <summary>The cell of a column index, null past the row's cells.</summary>
+        /// <summary>The sub-item at the column index, or null past the last.</summary>
         public ListViewSubItem GetSubItem(int index)
         {
             return index >= 0 && index < SubItems.Count ? SubItems[index] : null;

@@ -517,7 +517,7 @@ namespace CommonFrontEnd.Processor.INST
         private static void OpenAdminRegistration()
         {
             IsInstAuthResponse = true;
-            DealerTraderModel.GetInstance._selectedDealerIdentifier = null;
+            AddEditDealerTraderRegistrationVM.GetInstance._selectedDealerIdentifier = null;
             SIngletonClass.GETInstance.IsSelfRegistered = false;
             MainWindowVM.GetInstance.AdminRegistrationclick(null);
         }
@@ -753,13 +753,13 @@ namespace CommonFrontEnd.Processor.INST
         {
             // Set for every reply, including null and rejected ones, so the registration screen is
             // marked submitted either way.
-            DealerTraderModel.GetInstance.IsDealerInfoSubmited = true;
+            AddEditDealerTraderRegistrationVM.GetInstance.IsDealerInfoSubmited = true;
             if (eInstDealerRegistrationResponse != null && eInstDealerRegistrationResponse.ReplyCode == 0)
             {
                 if (!SIngletonClass.GETInstance.IsSelfRegistered)
                 {
                     SIngletonClass.GETInstance.IsSelfRegistered = true;
-                    DealerTraderModel.GetInstance.RenewDealerDetailVMVariables();
+                    AddEditDealerTraderRegistrationVM.GetInstance.Initializer();
                     MessageBox.Show(MessageConstants.CompleteAdminRegisteraion,
                         MessageConstants.MessageTitle, MessageBoxButton.OK, MessageBoxImage.Information);
                     InstitutionPersonalDownload();
@@ -788,13 +788,13 @@ namespace CommonFrontEnd.Processor.INST
                     }
                     else if (AUDFlag == AUD_ALTERATION || AUDFlag == AUD_ACTIVE_INACTIVE)
                     {
-                        DealerTraderModel.GetInstance.ResetDealerDetails();
+                        AddEditDealerTraderRegistrationVM.GetInstance.Clear();
                         if (MainWindowVM.GetInstance.DealerMemory.ContainsKey(key))
                         {
                             // The edited record is taken from DummyDealerTraderMemory, which must
                             // hold an entry under the same key.
                             MainWindowVM.GetInstance.DealerMemory[key] = MemoryManager.DummyDealerTraderMemory[key];
-                            DealerTraderModel.GetInstance.RenewDealerDetailVMVariables();
+                            AddEditDealerTraderRegistrationVM.GetInstance.Initializer();
                             DealerTraderViewModel.GetInstance.GetDealerListForSelectedDealer(key);
                             // Dealer id 0 is the institution's own record, so its name, short name
                             // and internal id are copied to the singleton.
@@ -811,7 +811,7 @@ namespace CommonFrontEnd.Processor.INST
                                 // The active and suspended messages are shown only for status
                                 // changes not made through the submit button. isSubmitButtonClick
                                 // is reset only in the general-update branch.
-                                if (DealerTraderViewModel.GetInstance.IsActive && !DealerTraderModel.GetInstance.isSubmitButtonClick)
+                                if (DealerTraderViewModel.GetInstance.IsActive && !AddEditDealerTraderRegistrationVM.GetInstance.isSubmitButtonClick)
                                 {
                                     string message = "Dealer : " + DealerId.ToString() + " - " + MainWindowVM.GetInstance.DealerMemory[key].DealerName
                                                 + " is now Active";
@@ -819,7 +819,7 @@ namespace CommonFrontEnd.Processor.INST
                                     DealerTraderViewModel.GetInstance.ReplyMessage = MainWindowVM.GetInstance.DealerMemory[key].DealerName
                                                                 + " Is Now Active";
                                 }
-                                else if (DealerTraderViewModel.GetInstance.IsSuspended && !DealerTraderModel.GetInstance.isSubmitButtonClick)
+                                else if (DealerTraderViewModel.GetInstance.IsSuspended && !AddEditDealerTraderRegistrationVM.GetInstance.isSubmitButtonClick)
                                 {
                                     string message = "Dealer : " + DealerId.ToString() + " - " + MainWindowVM.GetInstance.DealerMemory[key].DealerName
                                                 + " is now Suspended";
@@ -834,7 +834,7 @@ namespace CommonFrontEnd.Processor.INST
                                     PopUpWindow(message, MessageConstants.MessageTitle, true);
                                     DealerTraderViewModel.GetInstance.ReplyMessage = MainWindowVM.GetInstance.DealerMemory[key].DealerName
                                                                 + " Details Updated Successfully";
-                                    DealerTraderModel.GetInstance.isSubmitButtonClick = false;
+                                    AddEditDealerTraderRegistrationVM.GetInstance.isSubmitButtonClick = false;
                                 }
                             }
                         }
@@ -870,7 +870,7 @@ namespace CommonFrontEnd.Processor.INST
                                 else
                                     MainWindowVM.GetInstance.DealerMemory.Add(key, MemoryManager.DummyDealerTraderMemory[key]);
                             }
-                            DealerTraderModel.GetInstance.ErrorMessage = eInstDealerRegistrationResponse.ReplyText;
+                            AddEditDealerTraderRegistrationVM.GetInstance.ErrorMessage = eInstDealerRegistrationResponse.ReplyText;
                             var dealerTraderWindow = Application.Current.Windows.OfType<DealerTraderView>().FirstOrDefault();
                             if (dealerTraderWindow != null)
                             {
@@ -899,11 +899,11 @@ namespace CommonFrontEnd.Processor.INST
                     }
                     else if (AUDFlag == AUD_ALTERATION || AUDFlag == AUD_ACTIVE_INACTIVE)
                     {
-                        DealerTraderModel.GetInstance.ResetDealerDetails();
+                        AddEditDealerTraderRegistrationVM.GetInstance.Clear();
                         if (MainWindowVM.GetInstance.TraderMemory.ContainsKey(key))
                         {
                             MainWindowVM.GetInstance.TraderMemory[key] = MemoryManager.DummyDealerTraderMemory[key];
-                            DealerTraderModel.GetInstance.RenewDealerDetailVMVariables();
+                            AddEditDealerTraderRegistrationVM.GetInstance.Initializer();
                             DealerTraderViewModel.GetInstance.GetDealerListForSelectedDealer(key);
                             // Dealer ids 0 and 200 both denote the institution record here, so the
                             // institution details, SebiRegNo included, are refreshed.
@@ -959,11 +959,11 @@ namespace CommonFrontEnd.Processor.INST
                             if (Enumerable.Range(20000, 20001).Contains
                                 (eInstDealerRegistrationResponse.SourceMember) && (!SIngletonClass.GETInstance.IsZalvitroTerminal))
                             {
-                                DealerTraderModel.GetInstance.ErrorMessage = eInstDealerRegistrationResponse.ReplyText;
+                                AddEditDealerTraderRegistrationVM.GetInstance.ErrorMessage = eInstDealerRegistrationResponse.ReplyText;
                             }
                             else
                             {
-                                DealerTraderModel.GetInstance.ErrorMessage = MessageConstants.SendToBeadAdminForApprove;
+                                AddEditDealerTraderRegistrationVM.GetInstance.ErrorMessage = MessageConstants.SendToBeadAdminForApprove;
                             }
                         }
                     }

@@ -22,7 +22,7 @@ namespace CommonFrontEnd.View.Institution
             this.InitializeComponent();
             // Uses the shared view model instance, so field values stay with it between openings
             // of this window.
-            this.DataContext = AddEditDealerTraderRegistrationViewModel.GetInstance;
+            this.DataContext = AddEditDealerTraderRegistrationVM.GetInstance;
 
             this.Owner = Application.Current.MainWindow;
             // Maximize and minimize are enabled only once the window handle exists, which is why

@@ -1042,7 +1042,7 @@ namespace CommonFrontEnd.ViewModel.Institution
         /// The two lists must exist before AddItems runs, because AddItems checks them for null and
         /// selecting a role immediately loads rights.
         /// </summary>
-        private void Initializer()
+        internal void Initializer()
         {
             this.UserStatusList = new ObservableCollection<string>();
             this.UserRoleList = new ObservableCollection<string>();

@@ -49,6 +49,17 @@ namespace CommonFrontEnd.ViewModel.Institution
 
         private INSTAuthenticationProcessor 쌔싙;
 
+        // The side codes of an instruction (Order.BuySellFlag), the exchange name and the price
+        // texts of the last traded price checks.
+        private const string Buy = nameof(Common.Enumerations.Order.BuySellFlag.B);
+        private const string Sell = nameof(Common.Enumerations.Order.BuySellFlag.S);
+        private static readonly string ZALVITRO = Common.Enumerations.Exchange.ZALVITRO.ToString().ToUpper();
+        private const string LastTrdRateFormatter = "{0:0.00}";
+        private static readonly string price0 = string.Format(LastTrdRateFormatter, 0m);
+        private const string pricesecl = "-";
+        private const string CONST_STR_EMPTY = "";
+        private const string GenericErrorMsg = Constants.GenericErrorMsg;
+
         // The parent instruction being built from a batch file line.
         private ParentInstructionModel 쌔쌞;
     }

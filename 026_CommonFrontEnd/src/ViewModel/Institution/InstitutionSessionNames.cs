@@ -1,5 +1,7 @@
 namespace CommonFrontEnd.ViewModel.Institution
 {
+    using CommonFrontEnd.Common;
+
     // The login session (MarketWatch.Shared.SessionData) and the add/update/delete flag of the
     // split instruction being sent (SplitInstrcutionModelDeclaration.SplitAUD), read and written
     // by the institution screens under these names.
@@ -11,6 +13,41 @@ namespace CommonFrontEnd.ViewModel.Institution
 
     public class INSTSharedMemory : SharedMemories.SIngletonClass
     {
+    }
+
+    internal static class NeoCache
+    {
+        public static MarketWatch.Shared.SessionData state => MarketWatch.Shared.SessionData.GETInstance;
+    }
+
+    internal static class InstitutionEnumExtensions
+    {
+        /// <summary>The description of an enumeration value (CommonFunctions.GetEnumDescription).</summary>
+        public static string ToDescription(this System.Enum value) => value.GetEnumDescription();
+    }
+
+    /// <summary>
+    /// The rows of the quick split and bulk price change windows that the split screen answers:
+    /// the windows' grids and the rows sent from them, in order.
+    /// </summary>
+    internal class InstitutionInstructionWindowVM
+    {
+        public static ParentQuickSplitVM GetInstance => ParentQuickSplitVM.GetInstance;
+        public static System.Collections.ObjectModel.ObservableCollection<Model.Institution.ParentQuickSplitModel> ParentQuickSplitCollection => ParentQuickSplitVM.ParentQuickSplitCollection;
+        public static System.Collections.Generic.List<Model.Institution.ParentQuickSplitModel> sliceSplitLists => ParentQuickSplitVM.ValidSplits;
+        public static System.Collections.ObjectModel.ObservableCollection<Model.Institution.SplitBulkChangeModel> SplitBulkChangeCollection => SplitPriceBulkChangeVM.SplitBulkChangeCollection;
+        public static System.Collections.Generic.List<Model.Institution.SplitBulkChangeModel> splitBulkChangeLists => SplitPriceBulkChangeVM.ValidBulkSplits;
+    }
+
+    /// <summary>Logs an instruction or id with the reply text to the front end's day log.</summary>
+    internal static class LoggerUtility
+    {
+        private static readonly Newtonsoft.Json.JsonSerializerSettings Settings = new Newtonsoft.Json.JsonSerializerSettings { ReferenceLoopHandling = Newtonsoft.Json.ReferenceLoopHandling.Ignore };
+
+        public static void WriteTraceLog(object data, string text, string logType, string direction)
+        {
+            CommonFunctions.LogMessage(logType + "|" + direction + "|" + text + "|" + Newtonsoft.Json.JsonConvert.SerializeObject(data, Settings));
+        }
     }
 
     internal static class MySingleTon

@@ -304,7 +304,7 @@ Public Class Evaluator
     ''' Same stack walk for a postfix list passed in by the caller. It calls the Execute overload
     ''' that takes no context.
     ''' </summary>
-    Public Function EvaluateExpr(ByVal pobjPostFixElements As ArrayList, ByVal pobjEvaluationContext As EvaluationContext) As Element
+    Public Function EvaluateExpr(ByVal pobjPostFixElements As ArrayList, Optional ByVal pobjEvaluationContext As EvaluationContext = Nothing) As Element
         Dim lpobjStack As ObjectStack
         Dim pintCount As Integer
         Dim pintTotElements As Integer

@@ -233,11 +233,20 @@ namespace CommonFrontEnd.Model
         private int _Index;
         public int Index { get { return _Index; } set { Set(ref _Index, value); } }
 
+        // The row of the first leg.
+        public int Index0 => Index;
+
         private string _InsTypL0;
         public string InsTypL0 { get { return _InsTypL0; } set { Set(ref _InsTypL0, value); } }
 
         private bool? _IsChangeUp;
         public bool? IsChangeUp { get { return _IsChangeUp; } set { Set(ref _IsChangeUp, value); } }
+
+        private bool? _IsChangeValueUp0;
+        public bool? IsChangeValueUp0 { get { return _IsChangeValueUp0; } set { Set(ref _IsChangeValueUp0, value); } }
+
+        private bool? _IsChangePercentUp0;
+        public bool? IsChangePercentUp0 { get { return _IsChangePercentUp0; } set { Set(ref _IsChangePercentUp0, value); } }
 
         private bool _IsFGBuyQTY;
         public bool IsFGBuyQTY { get { return _IsFGBuyQTY; } set { Set(ref _IsFGBuyQTY, value); } }
@@ -319,6 +328,8 @@ namespace CommonFrontEnd.Model
 
         private string _LastTradeTime0;
         public string LastTradeTime0 { get { return _LastTradeTime0; } set { Set(ref _LastTradeTime0, value); } }
+        // The time of the first leg's last update, as the broadcast gives it.
+        public string LstUpdtTimeL0 { get { return LastTradeTime0; } set { LastTradeTime0 = value; } }
 
         private string _LastTradeTime1;
         public string LastTradeTime1 { get { return _LastTradeTime1; } set { Set(ref _LastTradeTime1, value); } }

@@ -16,6 +16,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
     using System.Linq;
     using System.Text;
     using System.Windows;
+    using ScripDetails = global::BroadcastReceiver.ScripDetails;
 
     /// <summary>
     /// MarketWatch View Model

@@ -13,6 +13,7 @@ using System.Runtime.CompilerServices;
 using System.Text;
 using System.Windows;
 using static CommonFrontEnd.Common.CommonFunctions;
+using ScripDetails = BroadcastReceiver.ScripDetails;
 
 namespace CommonFrontEnd.ViewModel.Touchline
 {

@@ -131,7 +131,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
         /// Each entry holds up to three securities in slots 0 to 2. The code, index and key fields
         /// that share a suffix describe the same slot.
         /// </summary>
-        public class TlineListData
+        public partial class TlineListData
         {
             public int ScripCode0
             {

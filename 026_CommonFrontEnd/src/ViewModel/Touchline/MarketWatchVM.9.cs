@@ -17,6 +17,7 @@ using System.Windows.Threading;
 using System.Xml.Serialization;
 using Utilities;
 using CommonFunctions = CommonFrontEnd.Common.CommonFunctions;
+using ScripDetails = BroadcastReceiver.ScripDetails;
 
 namespace CommonFrontEnd.ViewModel.Touchline
 {

@@ -551,7 +551,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
         private RelayCommand _marketMoverFreq;
         public RelayCommand MarketMoverFreq
         {
-            get { return _marketMoverFreq ?? (_marketMoverFreq = new RelayCommand(MarketMoverSettings)); }
+            get { return _marketMoverFreq ?? (_marketMoverFreq = new RelayCommand(_ => MarketMoverSettings())); }
         }
         /// <summary>
         /// Method to open Market Report Window
@@ -631,7 +631,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
         private RelayCommand _Window_Closing;
         public RelayCommand Window_Closing
         {
-            get { return _Window_Closing ?? (_Window_Closing = new RelayCommand(TabsClosing)); }
+            get { return _Window_Closing ?? (_Window_Closing = new RelayCommand(_ => TabsClosing())); }
         }
 
         private void TabsClosing()

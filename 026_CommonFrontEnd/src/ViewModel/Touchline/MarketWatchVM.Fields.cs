@@ -1,0 +1,35 @@
+using System;
+using System.Collections.Generic;
+using CommonFrontEnd.Model;
+
+namespace CommonFrontEnd.ViewModel.Touchline
+{
+    public partial class MarketWatchVM
+    {
+        // Backing fields of the properties.
+        private bool 싈싅;
+        private static bool 싈싕;
+        private string 싈싨;
+        private static string 싈싵;
+        private int 싈싶;
+        private string 싈싻;
+        private string 싈쌈;
+        private string 싈쌏;
+        private string 실슥;
+        private string 실신;
+        private static string 실쌚;
+
+        // The state of the key search, the scrip last selected, the scrip column names and the row being inserted.
+        private bool 싈쌞;
+        private TimeSpan 실싎;
+        private string 실싰 = string.Empty;
+        private static long 싈싪;
+        private static readonly List<string> 싈슨 = new List<string>();
+        private static bool 실슻;
+        private MarketWatchModel 실쌋;
+
+        // Hidden-string members: placeholders made from their names.
+        private static readonly string 실슭 = "실슭";
+        private static readonly string 실슱 = "실슱";
+    }
+}

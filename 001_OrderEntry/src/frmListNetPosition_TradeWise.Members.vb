@@ -5,7 +5,10 @@
 ''' </summary>
 Partial Public Class frmListNetPosition_TradeWise
 
-    ''' <summary>Builds the window and joins its handlers to the window's and its buttons' events.</summary>
+    ''' <summary>
+    ''' Builds the window, joins its handlers to the window's, its buttons' and its list's events
+    ''' and puts the totals' panels on its status strip.
+    ''' </summary>
     Public Sub New()
         InitializeComponent()
         AddHandler Me.Load, AddressOf frmListNetPosition_TradeWise_Load
@@ -16,6 +19,9 @@ Partial Public Class frmListNetPosition_TradeWise
         AddHandler Me.KeyDown, AddressOf frmListNetPosition_TradeWise_KeyDown
         AddHandler btnRefresh.Click, AddressOf btnRefresh_Click
         AddHandler btnClose.Click, AddressOf CloseList_Click
+        AddHandler lstNetPosition.ItemsChanged, AddressOf OnItemsChanged
+        AddStatusBarItems()
+        sbarStatusStrip.Items.Add(tslblNetMTMPL)
     End Sub
 
     ''' <summary>
@@ -42,10 +48,6 @@ Partial Public Class frmListNetPosition_TradeWise
         ApplyTickToRow(pstrPrice, pintRowIndex, "1", CStr(pintMarketType), pstrTokenKey, pdblLots, pblnIsNew)
     End Sub
 
-    Private Function ShowMessage(ByVal pobjOwner As IWin32Window, ByVal pstrText As String, ByVal pstrTitle As String, ByVal pstrHeading As String, ByVal pobjIcon As MessageBoxIcon) As DialogResult
-        Return ShowMessages.ShowMessage(pobjOwner, pstrText, pstrTitle, pstrHeading, pobjIcon)
-    End Function
-
     Private Delegate Sub bg(ByVal pRecordResult As String, ByVal selectedTab As String)
     Private Delegate Sub DelegateExecuteBSOMW()
     Private Delegate Sub UpdateMTMPLegOnControlDelegate(ByVal ldblNetMTMPL As Double)
@@ -55,6 +57,14 @@ Partial Public Class frmListNetPosition_TradeWise
     Friend Const VIEW_VVCLIENTWISENETPOSITION As String = "VIEW_VVCLIENTWISENETPOSITION"
     Friend Const VIEW_VVSCRIPTWISENETPOSITION As String = "VIEW_VVSCRIPTWISENETPOSITION"
     Friend WithEvents cmbSearchByType As New GUI.cmpCombobox
+
+    ''' <summary>
+    ''' The string table a.fn as this window's files read it (fn.X), ahead of the ZALRORO
+    ''' namespace's table of the same name that their import of ZALRORO also reaches.
+    ''' </summary>
+    Private NotInheritable Class fn
+        Inherits a.fn
+    End Class
 
     ''' <summary>Lists the positions of the key user^exchange^token.</summary>
     Private Sub ProcessListNetPositionsData(ByVal pstrKey As String)
@@ -84,7 +94,7 @@ Partial Public Class frmListNetPosition_TradeWise
 
     Friend Const BEP As String = "BEP"
 
-    Friend BOLTMode As Object
+    Friend BOLTMode As Boolean
 
     Friend Const BP_INSTR_DELIMITER1 As String = "BP_INSTR_DELIMITER1"
 
@@ -98,8 +108,10 @@ Partial Public Class frmListNetPosition_TradeWise
 
     Friend Const CASH_MARGIN_ONE_FILE As String = "CASH_MARGIN_ONE_FILE"
 
-    Private Function CDouble(ParamArray ByVal args() As Object) As Object
-        Return Nothing
+    ''' <summary>The number a text holds; 0 for a text that holds none.</summary>
+    Private Function CDouble(ByVal pobjValue As Object) As Double
+        If IsNumeric(pobjValue) Then Return CDbl(pobjValue)
+        Return 0
     End Function
 
     Friend NotInheritable Class COMMON_CONSTANTS
@@ -130,7 +142,7 @@ Partial Public Class frmListNetPosition_TradeWise
         Return Nothing
     End Function
 
-    Friend ComboText As Object
+    Friend ComboText As String = "ComboText"
 
     Friend NotInheritable Class ConfigurationConstants
         Public Const ENABLE_FUTURES_CONTRACT_NETPOS As String = "ENABLE_FUTURES_CONTRACT_NETPOS"
@@ -144,13 +156,16 @@ Partial Public Class frmListNetPosition_TradeWise
         Public Shared UserId As Object
     End Class
 
-    Friend Const DEFAULT_ZERO As String = "DEFAULT_ZERO"
+    Friend Const DEFAULT_ZERO As String = "0"
 
     Friend Const ENTITLEMENT_MARKET_LEVEL As String = "ENTITLEMENT_MARKET_LEVEL"
 
-    Private Function EnableControls(ParamArray ByVal args() As Object) As Object
-        Return Nothing
-    End Function
+    ''' <summary>Enables or disables the window's controls while a request is under way.</summary>
+    Private Sub EnableControls(ByVal pblnEnable As Boolean)
+        For Each objControl As Control In Me.Controls
+            objControl.Enabled = pblnEnable
+        Next
+    End Sub
 
     Private Function ExtractFinalLastTradeDamageData(ParamArray ByVal args() As Object) As Object
         Return Nothing
@@ -178,8 +193,6 @@ Partial Public Class frmListNetPosition_TradeWise
 
     Friend Const FORMNAME_THREADNAME As String = "FORMNAME_THREADNAME"
 
-    Friend Const FS As String = "FS"
-
     ''' <summary>The form's list, under the name this code uses.</summary>
     Private ReadOnly Property FastUltraWebListView As InheritedList.InheritedVirtualListfast
         Get
@@ -196,12 +209,12 @@ Partial Public Class frmListNetPosition_TradeWise
         pobjDatabaseConn = mstrNetPositiondbconn
     End Sub
 
-    Private Function GetExchangeId(ParamArray ByVal args() As Object) As Object
-        Return Nothing
+    Private Function GetExchangeId(ByVal pstrExchange As String) As String
+        Return gobjUtilityEMS.GetExchangeId(pstrExchange)
     End Function
 
-    Private Function GetExchangeString(ParamArray ByVal args() As Object) As Object
-        Return Nothing
+    Private Function GetExchangeString(ByVal pstrExchangeId As String) As String
+        Return gobjUtilityEMS.GetExchangeString(pstrExchangeId)
     End Function
 
     ''' <summary>The form's list, under the name this code calls.</summary>
@@ -214,20 +227,20 @@ Partial Public Class frmListNetPosition_TradeWise
         Return lstNetPosition
     End Function
 
-    Private Function GetMarketIDBasedOnSegmentNInstrumentName(ParamArray ByVal args() As Object) As Object
-        Return Nothing
+    Private Function GetMarketIDBasedOnSegmentNInstrumentName(ByVal pstrSegmentId As String, ByVal pstrInstrumentName As String) As Integer
+        Return gobjUtilityEMS.GetMarketIDBasedOnSegmentNInstrumentName(pstrSegmentId, pstrInstrumentName)
     End Function
 
-    Private Function GetMarketString(ParamArray ByVal args() As Object) As Object
-        Return Nothing
+    Private Function GetMarketString(ByVal pstrMarketId As String) As String
+        Return gobjUtilityEMS.GetMarketString(pstrMarketId)
     End Function
 
     Private Function GetMemoryData(ParamArray ByVal args() As Object) As Object
         Return Nothing
     End Function
 
-    Private Function GetSegmentId(ParamArray ByVal args() As Object) As Object
-        Return Nothing
+    Private Function GetSegmentId(ByVal pstrSegment As String) As String
+        Return gobjUtilityEMS.GetSegmentId(pstrSegment)
     End Function
 
     Friend Const IFO_MI_ID As String = "IFO_MI_ID"
@@ -240,7 +253,7 @@ Partial Public Class frmListNetPosition_TradeWise
         Return Nothing
     End Function
 
-    Friend IntraDayAll As Object
+    Friend IntraDayAll As String = "IntraDayAll"
 
     Private Function IsFromMemoryStock(ParamArray ByVal args() As Object) As Object
         Return Nothing
@@ -304,13 +317,13 @@ Partial Public Class frmListNetPosition_TradeWise
 
     Friend Const LABEL_TRADE_PRICE As String = "LABEL_TRADE_PRICE"
 
-    Friend LastRecordMessageIndicator As Object
+    Friend LastRecordMessageIndicator As String = "LastRecordMessageIndicator"
 
     Private Function LoadMessage(ParamArray ByVal args() As Object) As Object
         Return Nothing
     End Function
 
-    Friend LoginId As Object
+    Friend LoginId As String = "LoginId"
 
     Friend Const MKT_CURRENCY_VALUE As String = Constants.General.MKT_CURRENCY_VALUE
 
@@ -318,20 +331,14 @@ Partial Public Class frmListNetPosition_TradeWise
 
     Friend Const MTM_TOKEN_DELIMITER As String = "MTM_TOKEN_DELIMITER"
 
-    ''' <summary>The main window.</summary>
-    Private ReadOnly Property MainForm As frmMDI
-        Get
-            Return Global.큕.Globals.MainForm
-        End Get
-    End Property
+    Friend NetPosTempName As String = "NetPosTempName"
 
-    Friend NetPosTempName As Object
+    Friend NetPositionScriptFilter As String = "NetPositionScriptFilter"
 
-    Friend NetPositionScriptFilter As Object
+    Friend NotAuthorizedMessage As String = "NotAuthorizedMessage"
 
-    Friend NotAuthorizedMessage As Object
-
-    Friend NotAvailable As Object
+    ''' <summary>The search control's text for a field that does not apply.</summary>
+    Friend NotAvailable As String = "NA"
 
     Friend Const OPTION_TYPE_BLANK As String = "OPTION_TYPE_BLANK"
 
@@ -360,7 +367,7 @@ Partial Public Class frmListNetPosition_TradeWise
 
     Friend Const RS As String = "RS"
 
-    Friend RecentAll As Object
+    Friend RecentAll As String = "RecentAll"
 
     Private Function RemoveFormToCollection(ParamArray ByVal args() As Object) As Object
         Return Nothing
@@ -390,13 +397,14 @@ Partial Public Class frmListNetPosition_TradeWise
 
     Friend Const STR_SELECT_CHANGELIST As String = "STR_SELECT_CHANGELIST"
 
+    ''' <summary>The program's scrip master under this name.</summary>
     Friend NotInheritable Class ScriptMasterManager
-        Public Shared Function GetScript(ParamArray ByVal args() As Object) As Object
-            Return Nothing
+        Public Shared Function GetScript(ByVal pintExchangeId As Integer, ByVal plngToken As Long, ByVal pintMarketId As Integer) As Utilities.IScript
+            Return Global.큕.Globals.gobjScriptMaster.GetScript(pintExchangeId, plngToken, pintMarketId)
         End Function
     End Class
 
-    Friend SelectText As Object
+    Friend SelectText As String = "SelectText"
 
     Private Function SendDataToExtractFinalData(ParamArray ByVal args() As Object) As Object
         Return Nothing
@@ -406,9 +414,9 @@ Partial Public Class frmListNetPosition_TradeWise
         Return Nothing
     End Function
 
-    Friend SeriesAll As Object
+    Friend SeriesAll As String = "SeriesAll"
 
-    Friend SetAlwaysOnTop As Object
+    Friend SetAlwaysOnTop As Boolean
 
     Private Function SetColumns(ParamArray ByVal args() As Object) As Object
         Return Nothing
@@ -464,9 +472,18 @@ Partial Public Class frmListNetPosition_TradeWise
         Return Nothing
     End Function
 
-    Friend clsOrderWindowConstants As Object
+    Friend NotInheritable Class clsOrderWindowConstants
+        Public Const EXCHCODE As String = "EXCHCODE"
+        Public Const PARAMQTY As String = "PARAMQTY"
+        Public Const PARAMSEGMENT_ID As String = "PARAMSEGMENT_ID"
+        Public Const PARAMSERIES As String = "PARAMSERIES"
+        Public Const TOKEN_NO As String = "TOKEN_NO"
+        Public Const m_strClientCode As String = "m_strClientCode"
+    End Class
 
-    Friend eMemory As Object
+    Friend NotInheritable Class eMemory
+        Public Const RealTime As String = "RealTime"
+    End Class
 
     Friend gblnAssignedBranchesOption As String = ""
 
@@ -496,7 +513,11 @@ Partial Public Class frmListNetPosition_TradeWise
     Private Sub lvwStocks_ItemsChanged(ByVal sender As Object, ByVal e As EventArgs)
     End Sub
 
-    Friend m_obgMessagingFramework As Object
+    Friend NotInheritable Class m_obgMessagingFramework
+        Public Shared Function SetLastTime(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
 
     ''' <summary>The form's search control, under the name this code uses.</summary>
     Private ReadOnly Property m_objSDK As SearchControl.SearchControl
@@ -507,7 +528,11 @@ Partial Public Class frmListNetPosition_TradeWise
 
     Friend NotInheritable Class modGlobal
         Public Shared blnIsNetPositionTradeWiseOpen As Boolean
-        Public Shared ZALROROConnection As SqlClient.SqlConnection
+        Public Shared ReadOnly Property ZALROROConnection As SqlClient.SqlConnection
+            Get
+                Return Global.큕.Globals.gconZALRORO
+            End Get
+        End Property
         Public Shared ReadOnly Property LoginDetails As Utilities.UtilitiesHelper.UtilityLoginDetails
             Get
                 Return Global.큕.Globals.gobjLoginDetails
@@ -529,13 +554,79 @@ Partial Public Class frmListNetPosition_TradeWise
         End Function
     End Class
 
-    Friend modVariables As Object
+    ''' <summary>
+    ''' The session state the window reads under this name: the main window, the logged-in user
+    ''' and the transaction database are the program's own; the rest are this window's modes.
+    ''' </summary>
+    Friend NotInheritable Class modVariables
+        Public Shared ReadOnly Property MainForm As frmMDI
+            Get
+                Return Global.큕.Globals.MainForm
+            End Get
+        End Property
+        Public Shared ReadOnly Property LoggedUser As Object
+            Get
+                Return Global.큕.Globals.gobjLoginDetails
+            End Get
+        End Property
+        Public Shared Property cnnTransaction As SqlClient.SqlConnection
+            Get
+                Return Global.큕.Globals.gconTransaction
+            End Get
+            Set(ByVal value As SqlClient.SqlConnection)
+                Global.큕.Globals.gconTransaction = value
+            End Set
+        End Property
+        Public Shared ActiveScreen As String = ""
+        Public Shared ClearAccountOnActivate As Boolean
+        Public Shared ClientMode As Boolean
+        Public Shared FilterTimeOut As Integer
+        Public Shared FormHasFocus As Boolean
+        Public Shared IsBackOffice As Boolean
+        Public Shared MdiMode As Boolean = True
+        Public Shared MultiLegMode As Boolean
+        Public Shared OpenForms As New List(Of Form)
+        Public Shared TabbedMode As Boolean
+        Public Shared bShowSOD As Boolean
+        Public Shared showOrderErrorMessage As String = "showOrderErrorMessage"
+        Public Shared Function ActivateMainWindow(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+        ''' <summary>Sends the positions request to the application server and returns its reply.</summary>
+        Public Shared Function RequestListNetPosition(ByVal pstrServlet As String, ByVal pstrParameters() As String, ByVal pstrValues() As String, ByVal pblnSecure As Boolean, ByVal pobjDelegate As [Delegate], ByVal pblnIsOrderBook As Boolean, ByVal pstrOrderNumber As String) As String
+            Return modMDI.GetDataFromServer(pstrServlet, pstrParameters, pstrValues, pblnSecure, pobjDelegate, pblnIsOrderBook, pstrOrderNumber)
+        End Function
+        Public Shared Function SetWindowFocus(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Shared Function ShowErrorMessage(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Shared Function SwitchWindow(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+        Public Shared Function ToggleSelectionPanel(ParamArray ByVal args() As Object) As Object
+            Return Nothing
+        End Function
+    End Class
 
-    Friend mstrNetPositiondbconn As SqlClient.SqlConnection
+    Private ReadOnly Property mstrNetPositiondbconn As SqlClient.SqlConnection
+        Get
+            Return Global.큕.Globals.gconPositions
+        End Get
+    End Property
 
-    Friend mstrScreenDB As SqlClient.SqlConnection
+    Private ReadOnly Property mstrScreenDB As SqlClient.SqlConnection
+        Get
+            Return Global.큕.Globals.gconPositions
+        End Get
+    End Property
 
-    Friend mstrZALRORO As SqlClient.SqlConnection
+    Private ReadOnly Property mstrZALRORO As SqlClient.SqlConnection
+        Get
+            Return Global.큕.Globals.gconZALRORO
+        End Get
+    End Property
 
     ''' <summary>The form's list, under the name this code uses.</summary>
     Private ReadOnly Property olvNetPosition As InheritedList.InheritedVirtualListfast
@@ -550,13 +641,21 @@ Partial Public Class frmListNetPosition_TradeWise
         Public Shared IsSaveSearchCriteria As Boolean
         Public Shared IsUpdateUI As Boolean
         Public Shared LoginDetails As Object
-        Public Shared ScriptManager As Object
-        Public Shared UtilityEMS As Object
+        Public Shared ReadOnly Property ScriptManager As Utilities.UtilitiesHelper.UtilityScript
+            Get
+                Return Global.큕.Globals.gobjScriptMaster
+            End Get
+        End Property
+        Public Shared ReadOnly Property UtilityEMS As Object
+            Get
+                Return modMDI.gobjUtilityEMS
+            End Get
+        End Property
         Public Shared formCollection As Object
         Public Shared tabContol As Object
     End Class
 
-    Friend tokenUnderlyingSeperator As Object
+    Friend tokenUnderlyingSeperator As String = "tokenUnderlyingSeperator"
 
     Friend WithEvents tslblNetMTMPL As New System.Windows.Forms.ToolStripStatusLabel
 
@@ -586,13 +685,10 @@ Partial Public Class frmListNetPosition_TradeWise
         End Get
     End Property
 
-    Private Function 쿼(ParamArray ByVal args() As Object) As Object
-        Return Nothing
-    End Function
+    ''' <summary>The panels of the status strip that the totals are written to, under the names the window's code reads them by.</summary>
+    Private ReadOnly Property 쿼 As New ToolStripStatusLabel
 
-    Private Function 퀏(ParamArray ByVal args() As Object) As Object
-        Return Nothing
-    End Function
+    Private ReadOnly Property 퀏 As New ToolStripStatusLabel
 
     Private Function 퀔(ParamArray ByVal args() As Object) As Object
         Return Nothing
@@ -605,37 +701,25 @@ Partial Public Class frmListNetPosition_TradeWise
 
     Friend 퀰 As Object
 
-    Private Function 퀵(ParamArray ByVal args() As Object) As Object
-        Return Nothing
-    End Function
+    Private ReadOnly Property 퀵 As New ToolStripStatusLabel
 
     Private Function 퀿(ParamArray ByVal args() As Object) As Object
         Return Nothing
     End Function
 
-    Private Function 큃(ParamArray ByVal args() As Object) As Object
-        Return Nothing
-    End Function
+    Private ReadOnly Property 큃 As New ToolStripStatusLabel
 
     Private Function 큕(ParamArray ByVal args() As Object) As Object
         Return Nothing
     End Function
 
-    Private Function 큞(ParamArray ByVal args() As Object) As Object
-        Return Nothing
-    End Function
+    Private ReadOnly Property 큞 As New ToolStripStatusLabel
 
-    Private Function 큣(ParamArray ByVal args() As Object) As Object
-        Return Nothing
-    End Function
+    Private ReadOnly Property 큣 As New ToolStripStatusLabel
 
-    Private Function 클(ParamArray ByVal args() As Object) As Object
-        Return Nothing
-    End Function
+    Private ReadOnly Property 클 As New ToolStripStatusLabel
 
-    Private Function 큵(ParamArray ByVal args() As Object) As Object
-        Return Nothing
-    End Function
+    Private ReadOnly Property 큵 As New ToolStripStatusLabel
 
     ''' <summary>The blank text and the column names of the selected rows' exchange and token.</summary>
     Friend NotInheritable Class CommonFunctions

@@ -35,6 +35,14 @@ namespace CommonFrontEnd.Common
         }
 
         /// <summary>
+        /// The method that caught the exception is logged with it.
+        /// </summary>
+        public static void LogError(Exception ex, long value, System.Reflection.MethodBase method)
+        {
+            LogError(ex, value, method == null ? "" : method.Name);
+        }
+
+        /// <summary>
         /// The module and file numbers of the screen that caught the exception are logged with it.
         /// </summary>
         public static void LogError(Exception ex, int module, int file)

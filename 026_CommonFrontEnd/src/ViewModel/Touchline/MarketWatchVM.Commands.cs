@@ -1,3 +1,7 @@
+using System.IO;
+using CommonFrontEnd.Model;
+using ScripDetails = BroadcastReceiver.ScripDetails;
+
 namespace CommonFrontEnd.ViewModel.Touchline
 {
     public partial class MarketWatchVM
@@ -22,5 +26,18 @@ namespace CommonFrontEnd.ViewModel.Touchline
         private void InfoWin(object a) => OpenScripInfo();
         private void SaveProfileClick(object a) => OnSaveProfileSelection(a);
         private void ExecuteCommand() => ExecuteMyCommand();
+
+        // The row updates and the row writer under the names they are called by.
+        // The market movers of a mover kind and group, on a selection and on each tick of the rotation.
+        private void OnClickOfMarketMovers(string moverKind, string group) => LoadMarketWatchLine(moverKind, group);
+        private void FetchMarketMovers(string moverKind, string group) => LoadMarketWatchLine(moverKind, group);
+
+        private void UpdateGrid(int row, ScripDetails scripDetails) => UpdateTouchlineRow(row, scripDetails);
+        private void UpdateMarketWatchLegItem(int row, ScripDetails scripDetails, int leg = 0) => UpdateScripData(row, scripDetails, leg);
+        private static void ResetMarketWatchLegItem(MarketWatchModel item) => ResetTouchlineData(item);
+        private void UpdateScripinWatch(object model, string updateType) => updateMarketWatchList(model, updateType);
+        private void 슥(object model, string updateType) => updateMarketWatchList(model, updateType);
+        private void writeToCsv(MarketWatchModel model, StreamWriter writer, string separator) => Write_MWDataToFile(model, writer, separator);
+        private void ExportRowData(MarketWatchModel model, StreamWriter writer, string separator) => Write_MWDataToFile(model, writer, separator);
     }
 }

@@ -28,6 +28,10 @@ namespace CommonFrontEnd.ViewModel.Touchline
         private static bool 실슻;
         private MarketWatchModel 실쌋;
 
+        // The row being dragged, and whether the columns come from the market watch policy.
+        private MarketWatchModel currentDraggedMWItem;
+        private bool isMarketWatchPolicy;
+
         // Hidden-string members: placeholders made from their names.
         private static readonly string 실슭 = "실슭";
         private static readonly string 실슱 = "실슱";

@@ -40,7 +40,7 @@ namespace BroadcastReceiver
         public BestFive[] Det = new BestFive[5];
 
         public double ChangeValue;
-        public double ChangePercentage;
+        public string ChangePercentage;
         public long OI;
         public long OIValue;
         public int UnderlyingLTP;
@@ -104,8 +104,8 @@ namespace BroadcastReceiver
         public bool HasBroadcastCome;
         public string FiftyTwoHigh;
         public string FiftyTwoLow;
-        public DateTime FiftyTwoHighDate;
-        public DateTime FiftyTwoLowDate;
+        public string FiftyTwoHighDate;
+        public string FiftyTwoLowDate;
         public string pqfactor;
         public string slbYeild;
     }

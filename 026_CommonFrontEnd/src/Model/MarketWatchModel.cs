@@ -56,8 +56,8 @@ namespace CommonFrontEnd.Model
         private string _Btoken0;
         public string Btoken0 { get { return _Btoken0; } set { Set(ref _Btoken0, value); } }
 
-        private long _BuyQualtity10;
-        public long BuyQualtity10 { get { return _BuyQualtity10; } set { Set(ref _BuyQualtity10, value); } }
+        private double _BuyQualtity10;
+        public double BuyQualtity10 { get { return _BuyQualtity10; } set { Set(ref _BuyQualtity10, value); } }
 
         private long _BuyQualtity11;
         public long BuyQualtity11 { get { return _BuyQualtity11; } set { Set(ref _BuyQualtity11, value); } }
@@ -457,11 +457,11 @@ namespace CommonFrontEnd.Model
         private string _MWRFYPos0;
         public string MWRFYPos0 { get { return _MWRFYPos0; } set { Set(ref _MWRFYPos0, value); } }
 
-        private long _NoofBidBuy1;
-        public long NoofBidBuy1 { get { return _NoofBidBuy1; } set { Set(ref _NoofBidBuy1, value); } }
+        private double _NoofBidBuy1;
+        public double NoofBidBuy1 { get { return _NoofBidBuy1; } set { Set(ref _NoofBidBuy1, value); } }
 
-        private long _NoOfBidSell1;
-        public long NoOfBidSell1 { get { return _NoOfBidSell1; } set { Set(ref _NoOfBidSell1, value); } }
+        private double _NoOfBidSell1;
+        public double NoOfBidSell1 { get { return _NoOfBidSell1; } set { Set(ref _NoOfBidSell1, value); } }
 
         private string _NoOfDays0;
         public string NoOfDays0 { get { return _NoOfDays0; } set { Set(ref _NoOfDays0, value); } }
@@ -559,8 +559,8 @@ namespace CommonFrontEnd.Model
         private string _Segment_Market;
         public string Segment_Market { get { return _Segment_Market; } set { Set(ref _Segment_Market, value); } }
 
-        private long _SellQuantity10;
-        public long SellQuantity10 { get { return _SellQuantity10; } set { Set(ref _SellQuantity10, value); } }
+        private double _SellQuantity10;
+        public double SellQuantity10 { get { return _SellQuantity10; } set { Set(ref _SellQuantity10, value); } }
 
         private long _SellQuantity11;
         public long SellQuantity11 { get { return _SellQuantity11; } set { Set(ref _SellQuantity11, value); } }

@@ -56,8 +56,8 @@ namespace CommonFrontEnd.Model
         private string _Btoken0;
         public string Btoken0 { get { return _Btoken0; } set { Set(ref _Btoken0, value); } }
 
-        private long _BuyQualtity10;
-        public long BuyQualtity10 { get { return _BuyQualtity10; } set { Set(ref _BuyQualtity10, value); } }
+        private double _BuyQualtity10;
+        public double BuyQualtity10 { get { return _BuyQualtity10; } set { Set(ref _BuyQualtity10, value); } }
 
         private long _BuyQualtity11;
         public long BuyQualtity11 { get { return _BuyQualtity11; } set { Set(ref _BuyQualtity11, value); } }
@@ -233,11 +233,20 @@ namespace CommonFrontEnd.Model
         private int _Index;
         public int Index { get { return _Index; } set { Set(ref _Index, value); } }
 
+        // The row of the first leg.
+        public int Index0 => Index;
+
         private string _InsTypL0;
         public string InsTypL0 { get { return _InsTypL0; } set { Set(ref _InsTypL0, value); } }
 
         private bool? _IsChangeUp;
         public bool? IsChangeUp { get { return _IsChangeUp; } set { Set(ref _IsChangeUp, value); } }
+
+        private bool? _IsChangeValueUp0;
+        public bool? IsChangeValueUp0 { get { return _IsChangeValueUp0; } set { Set(ref _IsChangeValueUp0, value); } }
+
+        private bool? _IsChangePercentUp0;
+        public bool? IsChangePercentUp0 { get { return _IsChangePercentUp0; } set { Set(ref _IsChangePercentUp0, value); } }
 
         private bool _IsFGBuyQTY;
         public bool IsFGBuyQTY { get { return _IsFGBuyQTY; } set { Set(ref _IsFGBuyQTY, value); } }
@@ -319,6 +328,8 @@ namespace CommonFrontEnd.Model
 
         private string _LastTradeTime0;
         public string LastTradeTime0 { get { return _LastTradeTime0; } set { Set(ref _LastTradeTime0, value); } }
+        // The time of the first leg's last update, as the broadcast gives it.
+        public string LstUpdtTimeL0 { get { return LastTradeTime0; } set { LastTradeTime0 = value; } }
 
         private string _LastTradeTime1;
         public string LastTradeTime1 { get { return _LastTradeTime1; } set { Set(ref _LastTradeTime1, value); } }
@@ -446,11 +457,11 @@ namespace CommonFrontEnd.Model
         private string _MWRFYPos0;
         public string MWRFYPos0 { get { return _MWRFYPos0; } set { Set(ref _MWRFYPos0, value); } }
 
-        private long _NoofBidBuy1;
-        public long NoofBidBuy1 { get { return _NoofBidBuy1; } set { Set(ref _NoofBidBuy1, value); } }
+        private double _NoofBidBuy1;
+        public double NoofBidBuy1 { get { return _NoofBidBuy1; } set { Set(ref _NoofBidBuy1, value); } }
 
-        private long _NoOfBidSell1;
-        public long NoOfBidSell1 { get { return _NoOfBidSell1; } set { Set(ref _NoOfBidSell1, value); } }
+        private double _NoOfBidSell1;
+        public double NoOfBidSell1 { get { return _NoOfBidSell1; } set { Set(ref _NoOfBidSell1, value); } }
 
         private string _NoOfDays0;
         public string NoOfDays0 { get { return _NoOfDays0; } set { Set(ref _NoOfDays0, value); } }
@@ -548,8 +559,8 @@ namespace CommonFrontEnd.Model
         private string _Segment_Market;
         public string Segment_Market { get { return _Segment_Market; } set { Set(ref _Segment_Market, value); } }
 
-        private long _SellQuantity10;
-        public long SellQuantity10 { get { return _SellQuantity10; } set { Set(ref _SellQuantity10, value); } }
+        private double _SellQuantity10;
+        public double SellQuantity10 { get { return _SellQuantity10; } set { Set(ref _SellQuantity10, value); } }
 
         private long _SellQuantity11;
         public long SellQuantity11 { get { return _SellQuantity11; } set { Set(ref _SellQuantity11, value); } }

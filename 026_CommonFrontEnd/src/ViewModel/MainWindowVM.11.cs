@@ -21,6 +21,7 @@ using System.Runtime.Remoting.Contexts;
 using CommonFrontEnd.ViewModel.Auction;
 using CommonFrontEnd.Model.Auction;
 using CommonFrontEnd.ViewModel.Institution;
+using SubscribeList;
 using System.Windows.Forms;
 
 namespace CommonFrontEnd.ViewModel

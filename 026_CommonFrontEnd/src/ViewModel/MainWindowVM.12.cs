@@ -116,7 +116,7 @@ namespace CommonFrontEnd.ViewModel
             AssignRole();
             MenuVisibility();
 
-            if (SettingsManager.GETInstance.Role == Role.Admin.ToString())
+            if (SettingsManager.GETInstance.Role == Enumerations.Role.Admin.ToString())
             {
                 // Only Admin users copy static data and build the admin trade structures. This
                 // happens on every reply, before the reply code is checked.
@@ -135,7 +135,7 @@ namespace CommonFrontEnd.ViewModel
                 #region Existing Behaviour
                 if (obj.ReplyCode != 1)
                 {
-                    if (SettingsManager.GETInstance.Role == Role.Admin.ToString())
+                    if (SettingsManager.GETInstance.Role == Enumerations.Role.Admin.ToString())
                     {
                         #region incremental reading
                         // For Admin with incremental reading on, the trade binary file is read
@@ -174,7 +174,7 @@ namespace CommonFrontEnd.ViewModel
                     if ((txnLocIP = SettingsManager.GETInstance.SenderLocationId = parser.GetSetting(UI.FE, memberID)) == null)
                     {
                         string traderId = Convert.ToString(SettingsManager.GETInstance.TraderId);
-                        if ((SettingsManager.GETInstance.Role?.ToLower() == Role.Trader.ToString().ToLower()) && (traderId.Length > 3))
+                        if ((SettingsManager.GETInstance.Role?.ToLower() == Enumerations.Role.Trader.ToString().ToLower()) && (traderId.Length > 3))
                         {
                             싥싥.Send(state =>
                             {
@@ -207,7 +207,7 @@ namespace CommonFrontEnd.ViewModel
                             SettingsManager.GETInstance.SenderLocationId = txnLocIP = parser.GetSetting(UI.FE, txnLocIPTrid);
                             if (txnLocIP == null)
                             {
-                                if ((SettingsManager.GETInstance.Role?.ToLower() == Role.Trader.ToString().ToLower()))
+                                if ((SettingsManager.GETInstance.Role?.ToLower() == Enumerations.Role.Trader.ToString().ToLower()))
                                 {
                                     싥싥.Send(state =>
                                     {
@@ -668,7 +668,7 @@ namespace CommonFrontEnd.ViewModel
                 // For a Trader, the Normal buy window is opened and then the Fast one. A Fast
                 // window that was created is closed again at once, and the entry mode is put back
                 // to the configured default.
-                if (SettingsManager.GETInstance.Role == Role.Trader.ToString())
+                if (SettingsManager.GETInstance.Role == Enumerations.Role.Trader.ToString())
                 {
                     UtilityOrderDetails.GETInstance.CurrentOrderEntry = OrderEntryWindow.Normal.ToString().ToLower();
                     GetInstance.OrderEntryBuyWindow_Click(UI.BuyOrder);

@@ -346,7 +346,7 @@ namespace CommonFrontEnd.ViewModel
             // their Ad2Tr upload flags here, with defaults "I", "N" and "N".
             if (new List<int> { 0, 200 }.Any(x => x == UtilityLoginDetails.GETInstance.MemberId))
             {
-                UtilityLoginDetails.GETInstance.Role = Role.Admin.ToString();
+                UtilityLoginDetails.GETInstance.Role = Enumerations.Role.Admin.ToString();
                 UtilityLoginDetails.GETInstance.IsBowAllowed = false;
                 UtilityLoginDetails.GETInstance.IsAD2TRFormat = parser.GetSetting("OEUploadDwonload", "Ad2TrFormat") == null ? "I" : parser.GetSetting("OEUploadDwonload", "Ad2TrFormat");
                 UtilityLoginDetails.GETInstance.UpdateTimeinAd2TRflag = parser.GetSetting("OEUploadDwonload", "UpdateMWTimeInAd2Tr") == null ? "N" : parser.GetSetting("OEUploadDwonload", "UpdateMWTimeInAd2Tr");
@@ -355,7 +355,7 @@ namespace CommonFrontEnd.ViewModel
             else
             {
 
-                UtilityLoginDetails.GETInstance.Role = Role.Trader.ToString();
+                UtilityLoginDetails.GETInstance.Role = Enumerations.Role.Trader.ToString();
 
                 // This reads from parserOS, unlike the other settings, which use parser. Any value
                 // other than "Y", in either case, turns the dialog off, and so does a missing

@@ -6,6 +6,7 @@ using System.Linq;
 using System.Windows;
 using CommonFrontEnd.Common;
 using CommonFrontEnd.Controller;
+using CommonFrontEnd.Processor;
 using CommonFrontEnd.Global;
 using CommonFrontEnd.Model;
 using CommonFrontEnd.Model.ETIMessageStructure;

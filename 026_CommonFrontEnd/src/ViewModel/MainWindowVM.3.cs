@@ -34,6 +34,7 @@ using Convert = System.Convert;
 using Exception = System.Exception;
 using System.Runtime.InteropServices;
 using CommonFrontEnd.View.Institution;
+using AddEditDealerTraderRegistrationViewModel = CommonFrontEnd.ViewModel.Institution.AddEditDealerTraderRegistrationVM;
 
 namespace CommonFrontEnd.ViewModel
 {

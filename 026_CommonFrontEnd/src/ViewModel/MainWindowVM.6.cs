@@ -13,6 +13,7 @@ using CommonFrontEnd.View.Alerts;
 using CommonFrontEnd.View.Auction;
 using CommonFrontEnd.View.Option_Chain;
 using CommonFrontEnd.View.Order;
+using CommonFrontEnd.ViewModel.Order;
 using CommonFrontEnd.ViewModel.Trade;
 using Microsoft.Win32;
 using System;

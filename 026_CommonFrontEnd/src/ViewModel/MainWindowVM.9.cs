@@ -455,7 +455,7 @@ namespace CommonFrontEnd.ViewModel
         {
             if (SocketConnection.GETInstance.IsLoggedIN)
             {
-                if (SocketConnection.GETInstance.Role != Role.Admin.ToString())
+                if (SocketConnection.GETInstance.Role != Enumerations.Role.Admin.ToString())
                 {
 
                     if (UtilityOrderDetails.GETInstance.CurrentOrderEntry?.ToLower() == OrderEntryWindow.Normal.ToString().ToLower())

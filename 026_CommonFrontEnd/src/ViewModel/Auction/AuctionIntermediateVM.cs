@@ -16,6 +16,9 @@ using CommonFrontEnd.Global;
 
 namespace CommonFrontEnd.ViewModel.Auction
 {
+    // The type whose handle the hidden string table reads its texts by; the table's data is not in the tree.
+    using b = t;
+
     public class AuctionIntermediateVM : BaseViewModel
     {
         private string _addSubRate;

@@ -5,6 +5,13 @@ namespace CommonFrontEnd.SharedMemories
     /// </summary>
     public class CPCodeCurrency
     {
+        public string ParticipantId { get; set; }
+        public string ParticipantName { get; set; }
+        public char ParticipantStatus { get; set; }
+        public char DeleteFlag { get; set; }
+        public string InfoDate { get; set; }
+        /// <summary>The code a client's profile names, checked against the codes read.</summary>
+        public string CPCodeCurrencyValue { get { return ParticipantId; } }
     }
 
     /// <summary>
@@ -12,6 +19,11 @@ namespace CommonFrontEnd.SharedMemories
     /// </summary>
     public class CPCodeDerivative
     {
+        public string ParticipantId { get; set; }
+        public string ParticipantName { get; set; }
+        public char ParticipantStatus { get; set; }
+        public char DeleteFlag { get; set; }
+        public string InfoDate { get; set; }
     }
 
     /// <summary>
@@ -19,6 +31,11 @@ namespace CommonFrontEnd.SharedMemories
     /// </summary>
     public class CPCodeCommodity
     {
+        public string ParticipantId { get; set; }
+        public string ParticipantName { get; set; }
+        public char ParticipantStatus { get; set; }
+        public char DeleteFlag { get; set; }
+        public string InfoDate { get; set; }
     }
 
     /// <summary>
@@ -26,5 +43,10 @@ namespace CommonFrontEnd.SharedMemories
     /// </summary>
     public class CPCodeEGR
     {
+        public string ParticipantId { get; set; }
+        public string ParticipantName { get; set; }
+        public char ParticipantStatus { get; set; }
+        public char DeleteFlag { get; set; }
+        public string InfoDate { get; set; }
     }
 }

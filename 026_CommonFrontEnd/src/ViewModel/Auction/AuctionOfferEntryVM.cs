@@ -24,6 +24,7 @@ using MessageBox = System.Windows.MessageBox;
 
 namespace CommonFrontEnd.ViewModel.Auction
 {
+    using StringConstants = CommonFrontEnd.Common.StringConstants;
     public class AuctionOfferEntryVM : BaseViewModel
     {
         private ObservableCollection<string> _ScripNameCollection = new ObservableCollection<string>();

@@ -645,7 +645,7 @@ namespace CommonFrontEnd.ViewModel
     /// <summary>
     /// Constants of MainWindowVM.
     /// </summary>
-    public static class UIInterations
+    public static partial class UIInterations
     {
         public const string FixedSensex = "Fixed sensex";
         public const string GetCommonText = "Get common {0}";

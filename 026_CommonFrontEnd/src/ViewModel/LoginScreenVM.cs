@@ -37,7 +37,7 @@ namespace CommonFrontEnd.ViewModel
     /// <summary>
     /// Class refers to the Viewmodel for Login
     /// </summary>
-    public class LoginScreenVM : INotifyPropertyChanged
+    public partial class LoginScreenVM : INotifyPropertyChanged
     {
         #region fields
 

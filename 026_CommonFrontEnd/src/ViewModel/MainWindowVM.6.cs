@@ -273,10 +273,10 @@ namespace CommonFrontEnd.ViewModel
             // The time fields are zeroed and the same message tag is used for both order
             // downloads. Only the processor type and the command number tell the return-order
             // request apart from the online-user request.
-            orderRequest.Hour = 0;
-            orderRequest.Minute = 0;
-            orderRequest.Second = 0;
-            orderRequest.Filler = 0;
+            orderRequest.Hour = "0";
+            orderRequest.Minute = "0";
+            orderRequest.Second = "0";
+            orderRequest.Filler = "0";
             orderRequest.MessageTag = 604;
             _processor = new OrderRequestProcessor(new OrderRetPersonalDownload());
             _processor.ProcessRequest(orderRequest, (int)Enumerations.OrderCommandNo.ReturnOrder);
@@ -288,10 +288,10 @@ namespace CommonFrontEnd.ViewModel
             UtilityUI.GETInstance.EndofdownloadReceived = false;
             OrderRequestProcessor _processor = null;
             OrderNomralRequest orderRequest = new OrderNomralRequest();
-            orderRequest.Hour = 0;
-            orderRequest.Minute = 0;
-            orderRequest.Second = 0;
-            orderRequest.Filler = 0;
+            orderRequest.Hour = "0";
+            orderRequest.Minute = "0";
+            orderRequest.Second = "0";
+            orderRequest.Filler = "0";
             orderRequest.MessageTag = 604;
             _processor = new OrderRequestProcessor(new OrderNormalPersonalDownload());
             _processor.ProcessRequest(orderRequest, (int)Enumerations.OrderCommandNo.OnlineUserProformaReq);
@@ -313,10 +313,10 @@ namespace CommonFrontEnd.ViewModel
             tradeRequest.Market = 1;
             tradeRequest.PartitionID = 1;
             tradeRequest.ReservedField = 0;
-            tradeRequest.Hour = 0;
-            tradeRequest.Minute = 0;
-            tradeRequest.Second = 0;
-            tradeRequest.Filler = 0;
+            tradeRequest.Hour = "0";
+            tradeRequest.Minute = "0";
+            tradeRequest.Second = "0";
+            tradeRequest.Filler = "0";
             tradeRequest.MessageTag = 604;
             TradeRequestProcessor processor = new TradeRequestProcessor(new TraderTradePersonalDownload());
             // The request is built for every role, but it is sent only when the role is Trader.

@@ -10,6 +10,9 @@ using System.Windows.Documents;
 
 namespace CommonFrontEnd.Processor
 {
+    // The broadcast memory and the login session read under other names.
+    using InitEndPriceLoad = BroadcastMaster.BroadcastMasterMemory;
+    using SettingsSharedMemory2 = MarketWatch.Shared.SessionData;
     /// <summary>
     /// Keeps the in-memory net positions up to date as trade confirmations arrive, and raises the
     /// alerts for capital utilisation and broker suspension or reactivation. Every member is

@@ -46,7 +46,7 @@ namespace MarketWatch.ViewModel
             set
             {
                 _cashDeposit = value;
-                OnStaticPropertyChanged(슥.b.wn.시싦());
+                OnStaticPropertyChanged(b.wn.시싦());
             }
         }
 
@@ -56,7 +56,7 @@ namespace MarketWatch.ViewModel
             set
             {
                 _additionalDeposit = value;
-                OnStaticPropertyChanged(슥.b.wn.시싃());
+                OnStaticPropertyChanged(b.wn.시싃());
             }
         }
 
@@ -66,7 +66,7 @@ namespace MarketWatch.ViewModel
             set
             {
                 _usedMargin = value;
-                OnStaticPropertyChanged(슥.b.wn.시싯());
+                OnStaticPropertyChanged(b.wn.시싯());
             }
         }
 
@@ -76,7 +76,7 @@ namespace MarketWatch.ViewModel
             set
             {
                 _despositRemaining = value;
-                OnStaticPropertyChanged(슥.b.wn.시싗());
+                OnStaticPropertyChanged(b.wn.시싗());
             }
         }
 
@@ -86,7 +86,7 @@ namespace MarketWatch.ViewModel
             set
             {
                 _profitLoss = value;
-                OnStaticPropertyChanged(슥.b.wn.시싮());
+                OnStaticPropertyChanged(b.wn.시싮());
             }
         }
 
@@ -96,7 +96,7 @@ namespace MarketWatch.ViewModel
             set
             {
                 _mtm = value;
-                OnStaticPropertyChanged(슥.b.wn.시쌛());
+                OnStaticPropertyChanged(b.wn.시쌛());
             }
         }
 
@@ -106,7 +106,7 @@ namespace MarketWatch.ViewModel
             set
             {
                 _equitySales = value;
-                OnStaticPropertyChanged(슥.b.wn.시싂());
+                OnStaticPropertyChanged(b.wn.시싂());
             }
         }
         private void RefreshData()
@@ -169,20 +169,20 @@ namespace MarketWatch.ViewModel
                     // values stay on screen and the server's message is shown instead.
                     if (BLMgReply.ReplyCode.Equals(0))
                     {
-                        CashDeposit = BLMgReply.CashDeposit;
-                        AdditionalDeposit = BLMgReply.AdditionalDeposit;
-                        ProfitLoss = BLMgReply.PLMargin;
-                        MTM = BLMgReply.MTMMargin;
-                        EquitySales = BLMgReply.EquitySales;
+                        CashDeposit = System.Text.Encoding.ASCII.GetString(BLMgReply.CashDeposit).TrimEnd((char)0);
+                        AdditionalDeposit = System.Text.Encoding.ASCII.GetString(BLMgReply.AdditionalDeposit).TrimEnd((char)0);
+                        ProfitLoss = System.Text.Encoding.ASCII.GetString(BLMgReply.PLMargin).TrimEnd((char)0);
+                        MTM = System.Text.Encoding.ASCII.GetString(BLMgReply.MTMMargin).TrimEnd((char)0);
+                        EquitySales = System.Text.Encoding.ASCII.GetString(BLMgReply.EquitySales).TrimEnd((char)0);
 
-                        UsedMargin = BLMgReply.DepositUsed;
-                        DespositRemaining = BLMgReply.DepositRemaining;
+                        UsedMargin = System.Text.Encoding.ASCII.GetString(BLMgReply.DepositUsed).TrimEnd((char)0);
+                        DespositRemaining = System.Text.Encoding.ASCII.GetString(BLMgReply.DepositRemaining).TrimEnd((char)0);
                     }
                     else
                     {
                         // MessageBox.Show needs a UI thread, so this warning relies on the reply
                         // being delivered on one.
-                        MessageBox.Show(BLMgReply.ReplyMsg, CommonFrontEnd.View.BowNotice.BowLabel.Warning, MessageBoxButton.OK, MessageBoxImage.Asterisk);
+                        MessageBox.Show(System.Text.Encoding.ASCII.GetString(BLMgReply.ReplyMsg).TrimEnd((char)0), CommonFrontEnd.View.BowNotice.BowLabel.Warning, MessageBoxButton.OK, MessageBoxImage.Asterisk);
                     }
                 }
                 catch (Exception ex)

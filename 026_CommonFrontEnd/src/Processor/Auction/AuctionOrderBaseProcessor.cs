@@ -275,7 +275,7 @@ namespace CommonFrontEnd.Processor.Auction
                             oAuctioOrderRqProcessor = new AuctionOrderRequestProcessor(new ModifyAuctionOrder());
                             if (AuctionIntermediateVM.IntermediateAuctionOrderQueue?.Count > 0 && (AuctionIntermediateVM.indexNo < AuctionIntermediateVM.IntermediateAuctionOrderQueue?.Count))
                             {
-                                oAuctioOrderRqProcessor.ProcessRequest(AuctionIntermediateVM.IntermediateAuctionOrderQueue[AuctionIntermediateVM.indexNo]);
+                                oAuctioOrderRqProcessor.ProcessRequest((AuctionOrderModel)AuctionIntermediateVM.IntermediateAuctionOrderQueue[AuctionIntermediateVM.indexNo]);
                             }
                             else
                             {
@@ -291,7 +291,7 @@ namespace CommonFrontEnd.Processor.Auction
                             oAuctioOrderRqProcessor = new AuctionOrderRequestProcessor(new DeleteAuctionOrder());
                             if (AuctionPendingVM.AuctionPendingOfferQueue?.Count > 0 && (AuctionPendingVM.indexNo < AuctionPendingVM.AuctionPendingOfferQueue?.Count))
                             {
-                                oAuctioOrderRqProcessor.ProcessRequest( AuctionPendingVM.AuctionPendingOfferQueue[AuctionPendingVM.indexNo]);
+                                oAuctioOrderRqProcessor.ProcessRequest((AuctionOrderModel)AuctionPendingVM.AuctionPendingOfferQueue[AuctionPendingVM.indexNo]);
                             }
                             else
                             {

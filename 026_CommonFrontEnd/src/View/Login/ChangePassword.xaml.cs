@@ -27,7 +27,7 @@ namespace CommonFrontEnd.View.Login
         public ChangePassword()
         {
             this.InitializeComponent();
-            this.DataContext = new CommonFrontEnd.ViewModel.Login.ChangePasswordVM();
+            this.DataContext = new CommonFrontEnd.ViewModel.Login.ChangePasswordViewModel();
         }
 
         protected override void OnClosing(System.ComponentModel.CancelEventArgs e)

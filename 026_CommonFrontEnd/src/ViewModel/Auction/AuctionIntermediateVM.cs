@@ -18,6 +18,9 @@ namespace CommonFrontEnd.ViewModel.Auction
 {
     public class AuctionIntermediateVM : BaseViewModel
     {
+        // The type whose handle keys this view model's entries of the string table t.
+        private sealed class b { }
+
         private string _addSubRate;
         private string _titleAuctionIntermediate = Resource_StringDecryption.STR_INTERMEDIATE_MODIFY;
         private AuctionIntermediateModel _selectedIntermediate;

@@ -206,22 +206,22 @@ namespace CommonFrontEnd.ViewModel.Login
             if (changePassword != null)
             {
                 if (changePassword.
-                    쌜쌉 != null)
+                    pwdOldPassword != null)
                 {
                     changePassword.
-                        쌜쌉.Password = string.Empty;
+                        pwdOldPassword.Password = string.Empty;
                 }
                 if (changePassword.
-                  쌜싶 != null)
+                  pwdNewPassword != null)
                 {
                     changePassword.
-                        쌜싶.Password = string.Empty;
+                        pwdNewPassword.Password = string.Empty;
                 }
                 if (changePassword.
-                    쌜싨 != null)
+                    pwdConfirmPassword != null)
                 {
                     changePassword.
-                        쌜싨.Password = string.Empty;
+                        pwdConfirmPassword.Password = string.Empty;
                 }
             }
             txtVisiblePasswordbox = string.Empty;
@@ -303,7 +303,7 @@ namespace CommonFrontEnd.ViewModel.Login
                 if (INSTAuthenticationProcessor.IsInstAuthResponse == true)
                 {
                     INSTAuthenticationProcessor.IsInstAuthResponse = true;
-                    싥.싫슬.Set();
+                    ResetEvents.AcceptTraderManualEvent.Set();
                 }
             }
         }

@@ -571,8 +571,8 @@ namespace CommonFrontEnd.ViewModel.Trade
                 GroupWiseLimitsCollection.All(x => { x.Status = Status.Allowed.ToString(); return true; });
                 AllowedScripCollection = new ObservableCollection<ScripAllowed>();
 
-                string sessionMemberId = global::userDetails.GETInstance.MemberId.ToString();
-                string sessionTraderId = global::userDetails.GETInstance.TraderId.ToString();
+                string sessionMemberId = MarketWatch.Shared.SessionData.GETInstance.MemberId.ToString();
+                string sessionTraderId = MarketWatch.Shared.SessionData.GETInstance.TraderId.ToString();
                 // The ids are parsed with Convert.ToInt32, so a value outside int range throws
                 // here.
                 var key = new KeyValuePair<string, int>(ApplicationConstants.TRADER, Convert.ToInt32(sessionTraderId));

@@ -6,6 +6,8 @@ using CommonFrontEnd.SharedMemories;
 
 namespace CommonFrontEnd.ViewModel.Trade
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using LoginDetails = MarketWatch.Shared.SessionData;
     public class PersonalDownloadProgressVM : BaseViewModel
     {
         #region Instance Variable()
@@ -78,7 +80,7 @@ namespace CommonFrontEnd.ViewModel.Trade
                 TradeCountVisibility = "Collapsed";
             }
             // Each received trade event pushes the latest total into TradeCount.
-            MemoryManager.OnTradeUMSRecieved += ReceiveTradeCountPersonalDownload;
+            MemoryManager.UpdateMainWindowCount += ReceiveTradeCountPersonalDownload;
         }
         #endregion
 

@@ -11,6 +11,8 @@ using CommonFrontEnd.Model.Trade;
 
 namespace CommonFrontEnd.ViewModel.Trade
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using LoginDetails = MarketWatch.Shared.SessionData;
     class PersonalDownloadSettingVM : BaseViewModel
     {
         #region Instance Variable()

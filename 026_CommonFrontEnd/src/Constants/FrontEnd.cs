@@ -499,6 +499,7 @@ namespace CommonFrontEnd
         public const string EXPIRED = "EXPIRED";
         public const string ACTIVE = "ACTIVE";
         public const string Blocked = "Blocked";
+        public const string BLANK = "BLANK";
     }
 
     /// <summary>

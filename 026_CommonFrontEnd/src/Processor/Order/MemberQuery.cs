@@ -40,6 +40,14 @@ namespace CommonFrontEnd.Processor.Order
             return oAuctionMarketInfoRequest;
         }
 
+        /// <summary>
+        /// Sends the auction market information query of the auction details window.
+        /// </summary>
+        public int PlaceMemberQuery(BaseMemberQuery oBaseMemberQuery)
+        {
+            return Controller.SenderController.GetInstance.CheckAvailableMemory(ConvertAuc(oBaseMemberQuery));
+        }
+
         #region ProcessResponseBFResponse
         public void ProcessResponseBFResponse(EBaseRequest oBaseMemberQuery)
         {

@@ -74,11 +74,11 @@ namespace CommonFrontEnd.View.Order
 		{
 			// The string form of the DataContext under the pointer is taken as the clicked
 			// column's name. Clicks on Constant.ALL leave the current search field unchanged.
-			if (Convert.ToString(((FrameworkElement)e.Device.DirectlyOver).DataContext) != Constant.ALL)
+			if (Convert.ToString(((FrameworkElement)e.MouseDevice.DirectlyOver).DataContext) != Constant.ALL)
 			{
 				// Maps a column name to its search field. Any name not listed, including clicks on
 				// cells, falls back to SPL_SECURITY_CODE.
-				PendingOrderClassicVM.GETInstance.selectedColoumnName = Convert.ToString(((FrameworkElement)e.Device.DirectlyOver).DataContext) == Constant.COL_SECURITY_CODE ? Constant.SECURITY_CODE : Convert.ToString(((FrameworkElement)e.Device.DirectlyOver).DataContext) == Constant.COL_EXCHANGE ? Constant.COL_EXCHANGE : Convert.ToString(((FrameworkElement)e.Device.DirectlyOver).DataContext) == Constant.COL_SHORT_NAME ? Constant.SPL_SECURITY_CODE : Convert.ToString(((FrameworkElement)e.Device.DirectlyOver).DataContext) == Constant.COL_MARKET_TYPE ? Constant.COL_MARKET_TYPE : Convert.ToString(((FrameworkElement)e.Device.DirectlyOver).DataContext) == Constant.COL_ON_BEHALF_OF ? Constant.ON_BEHALF_OF : Convert.ToString(((FrameworkElement)e.Device.DirectlyOver).DataContext) == Constant.COL_BROKER ? Constant.BROKER : Convert.ToString(((FrameworkElement)e.Device.DirectlyOver).DataContext) == Constant.COL_SYMBOL ? Constant.SYMBOL : Convert.ToString(((FrameworkElement)e.Device.DirectlyOver).DataContext) == Constant.COL_ORDER_STATE ? Constant.ORDER_STATE : Convert.ToString(((FrameworkElement)e.Device.DirectlyOver).DataContext) == Constant.COL_ORDER_DATE ? Constant.ORDER_DATE : Convert.ToString(((FrameworkElement)e.Device.DirectlyOver).DataContext) == Constant.COL_MOD_DATE ? Constant.MOD_DATE : Convert.ToString(((FrameworkElement)e.Device.DirectlyOver).DataContext) == Constant.COL_SERIES ? Constant.SERIES : Convert.ToString(((FrameworkElement)e.Device.DirectlyOver).DataContext) == Constant.COL_MOD_TIME ? Constant.MOD_TIME : Convert.ToString(((FrameworkElement)e.Device.DirectlyOver).DataContext) == Constant.COL_ORDER_TIME ? Constant.COL_ORDER_TIME : Convert.ToString(((FrameworkElement)e.Device.DirectlyOver).DataContext) == Constant.COL_SOURCE ? Constant.COL_SOURCE : Convert.ToString(((FrameworkElement)e.Device.DirectlyOver).DataContext) == Constant.COL_ACCOUNT ? Constant.ACCOUNT : Convert.ToString(((FrameworkElement)e.Device.DirectlyOver).DataContext) == Constant.COL_COM_CODE ? Constant.COL_COM_CODE : Convert.ToString(((FrameworkElement)e.Device.DirectlyOver).DataContext) == Constant.COL_SHORT_NAME ? Constant.SPL_SECURITY_CODE : Constant.SPL_SECURITY_CODE;
+				PendingOrderClassicVM.GETInstance.selectedColoumnName = Convert.ToString(((FrameworkElement)e.MouseDevice.DirectlyOver).DataContext) == Constant.COL_SECURITY_CODE ? Constant.SECURITY_CODE : Convert.ToString(((FrameworkElement)e.MouseDevice.DirectlyOver).DataContext) == Constant.COL_EXCHANGE ? Constant.COL_EXCHANGE : Convert.ToString(((FrameworkElement)e.MouseDevice.DirectlyOver).DataContext) == Constant.COL_SHORT_NAME ? Constant.SPL_SECURITY_CODE : Convert.ToString(((FrameworkElement)e.MouseDevice.DirectlyOver).DataContext) == Constant.COL_MARKET_TYPE ? Constant.COL_MARKET_TYPE : Convert.ToString(((FrameworkElement)e.MouseDevice.DirectlyOver).DataContext) == Constant.COL_ON_BEHALF_OF ? Constant.ON_BEHALF_OF : Convert.ToString(((FrameworkElement)e.MouseDevice.DirectlyOver).DataContext) == Constant.COL_BROKER ? Constant.BROKER : Convert.ToString(((FrameworkElement)e.MouseDevice.DirectlyOver).DataContext) == Constant.COL_SYMBOL ? Constant.SYMBOL : Convert.ToString(((FrameworkElement)e.MouseDevice.DirectlyOver).DataContext) == Constant.COL_ORDER_STATE ? Constant.ORDER_STATE : Convert.ToString(((FrameworkElement)e.MouseDevice.DirectlyOver).DataContext) == Constant.COL_ORDER_DATE ? Constant.ORDER_DATE : Convert.ToString(((FrameworkElement)e.MouseDevice.DirectlyOver).DataContext) == Constant.COL_MOD_DATE ? Constant.MOD_DATE : Convert.ToString(((FrameworkElement)e.MouseDevice.DirectlyOver).DataContext) == Constant.COL_SERIES ? Constant.SERIES : Convert.ToString(((FrameworkElement)e.MouseDevice.DirectlyOver).DataContext) == Constant.COL_MOD_TIME ? Constant.MOD_TIME : Convert.ToString(((FrameworkElement)e.MouseDevice.DirectlyOver).DataContext) == Constant.COL_ORDER_TIME ? Constant.COL_ORDER_TIME : Convert.ToString(((FrameworkElement)e.MouseDevice.DirectlyOver).DataContext) == Constant.COL_SOURCE ? Constant.COL_SOURCE : Convert.ToString(((FrameworkElement)e.MouseDevice.DirectlyOver).DataContext) == Constant.COL_ACCOUNT ? Constant.ACCOUNT : Convert.ToString(((FrameworkElement)e.MouseDevice.DirectlyOver).DataContext) == Constant.COL_COM_CODE ? Constant.COL_COM_CODE : Convert.ToString(((FrameworkElement)e.MouseDevice.DirectlyOver).DataContext) == Constant.COL_SHORT_NAME ? Constant.SPL_SECURITY_CODE : Constant.SPL_SECURITY_CODE;
 				// Pendingcount is reset whenever the search field changes.
 				PendingOrderClassicVM.Pendingcount = 0;
 
@@ -91,7 +91,7 @@ namespace CommonFrontEnd.View.Order
 		private void DataGrid_KeyDown(object sender, KeyEventArgs e)
 		{
 
-			if (e.Device.Modifiers == ModifierKeys.None && e.Key == Key.Up)
+			if (e.KeyboardDevice.Modifiers == ModifierKeys.None && e.Key == Key.Up)
 			{
 				int selectIndex = ((DataGrid)sender).SelectedIndex;
 				int rowCount = TraceDataGrid.Items.Count;
@@ -134,7 +134,7 @@ namespace CommonFrontEnd.View.Order
 				// selection a second time.
 				e.Handled = true;
 			}
-			else if (e.Device.Modifiers == ModifierKeys.None && e.Key == Key.Down)
+			else if (e.KeyboardDevice.Modifiers == ModifierKeys.None && e.Key == Key.Down)
 			{
 				int selectIndex = ((DataGrid)sender).SelectedIndex;
 				int rowCount = TraceDataGrid.Items.Count;
@@ -170,7 +170,7 @@ namespace CommonFrontEnd.View.Order
 				// selection a second time.
 				e.Handled = true;
 			}
-			else if (e.Device.Modifiers == ModifierKeys.None && (e.Key == Key.Home || e.Key == Key.End))
+			else if (e.KeyboardDevice.Modifiers == ModifierKeys.None && (e.Key == Key.Home || e.Key == Key.End))
 			{
 				int selectIndex = ((DataGrid)sender).SelectedIndex;
 				int rowCount = TraceDataGrid.Items.Count;
@@ -201,7 +201,7 @@ namespace CommonFrontEnd.View.Order
 				}
 				e.Handled = true;
 			}
-			else if (e.Device.Modifiers == ModifierKeys.None && e.Key == Key.Space)
+			else if (e.KeyboardDevice.Modifiers == ModifierKeys.None && e.Key == Key.Space)
 			{
 				int selectIndex = ((DataGrid)sender).SelectedIndex;
 				int rowCount = TraceDataGrid.Items.Count;
@@ -221,7 +221,7 @@ namespace CommonFrontEnd.View.Order
 				}
 				e.Handled = true;
 			}
-			else if (e.Device.Modifiers == ModifierKeys.Shift && e.Key == Key.Down)
+			else if (e.KeyboardDevice.Modifiers == ModifierKeys.Shift && e.Key == Key.Down)
 			{
 				int selectIndex = ((DataGrid)sender).SelectedIndex;
 				int rowCount = TraceDataGrid.Items.Count;
@@ -237,7 +237,7 @@ namespace CommonFrontEnd.View.Order
 				}
 				e.Handled = true;
 			}
-			else if (e.Device.Modifiers == ModifierKeys.Shift && e.Key == Key.Up)
+			else if (e.KeyboardDevice.Modifiers == ModifierKeys.Shift && e.Key == Key.Up)
 			{
 				// Shift+Up is swallowed so the grid does not change the range on its own.
 				e.Handled = true;

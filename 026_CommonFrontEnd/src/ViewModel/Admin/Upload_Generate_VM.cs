@@ -14,6 +14,8 @@ using System.Windows;
 
 namespace CommonFrontEnd.ViewModel.Admin
 {
+    // The extranet addresses of the terminal settings read under another name.
+    using IniFileReadUtility = CommonFrontEnd.SharedMemories.TerminalConfiguration;
     // The login session (MarketWatch.Shared.SessionData) read under another name.
     using ServerConfigurationInfo = MarketWatch.Shared.SessionData;
     class Upload_Generate_VM: BaseViewModel
@@ -954,22 +956,22 @@ namespace CommonFrontEnd.ViewModel.Admin
                                     switch (Status)
                                     {
                                         case '1':
-                                            ob.Status = CommonFrontEnd.SharedMemories.Status.ENABLED;
+                                            ob.Status = CommonFrontEnd.Status.ENABLED;
                                             break;
                                         case '2':
-                                            ob.Status = CommonFrontEnd.SharedMemories.Status.DISABLED;
+                                            ob.Status = CommonFrontEnd.Status.DISABLED;
                                             break;
                                         case '3':
-                                            ob.Status = CommonFrontEnd.SharedMemories.Status.GFD_EXPIRED;
+                                            ob.Status = CommonFrontEnd.Status.GFD_EXPIRED;
                                             break;
                                         case '4':
-                                            ob.Status = CommonFrontEnd.SharedMemories.Status.EXPIRED;
+                                            ob.Status = CommonFrontEnd.Status.EXPIRED;
                                             break;
                                         case '5':
-                                            ob.Status = CommonFrontEnd.SharedMemories.Status.ACTIVE;
+                                            ob.Status = CommonFrontEnd.Status.ACTIVE;
                                             break;
                                         default:
-                                            ob.Status = CommonFrontEnd.SharedMemories.Status.BLANK;
+                                            ob.Status = CommonFrontEnd.Status.BLANK;
                                             break;
                                     }
                                     ob.Mobile = (new String(reader.ReadChars(15))).Replace("\0", "");

@@ -13,6 +13,7 @@ using System.Windows;
 using System.Windows.Controls;
 using System.Windows.Input;
 using BroadcastMaster;
+using static CommonFrontEnd.ViewModel.MainWindowVM;
 namespace CommonFrontEnd.ViewModel.Auction
 {
     public class AuctionDetVM : BaseViewModel
@@ -294,7 +295,7 @@ namespace CommonFrontEnd.ViewModel.Auction
             // A single scrip is queried for each request. MessageTag 2222 is fixed for every
             // member query built here.
             memberquery.NoOfScrips_s = 1;
-            memberquery.MessageTag = (uint)2222;
+            memberquery.MessageTag = 2222;
             return memberquery;
         }
 

@@ -24,6 +24,10 @@ using MessageBox = System.Windows.MessageBox;
 
 namespace CommonFrontEnd.ViewModel.Auction
 {
+    // 026's texts, not the StringConstants of 008 in the global namespace, which would hide them;
+    // the auction picture of the broadcast memory.
+    using StringConstants = CommonFrontEnd.Common.StringConstants;
+    using AUCTIONMPBDETNFCAST = BroadcastReceiver.AUCTIONMPBDETNFCAST;
     public class AuctionOfferEntryVM : BaseViewModel
     {
         private ObservableCollection<string> _ScripNameCollection = new ObservableCollection<string>();

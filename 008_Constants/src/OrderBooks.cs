@@ -34,19 +34,8 @@ namespace Constants
     public static partial class MessageIdentifiers
     {
         public const string MESSAGE_TRADE_STREAM = "T";
-        public const string MESSAGE_ORDER_STREAM = "O";
-        // The other codes the main window and the multi-leg watch compare or send; no code of
-        // theirs is known here, so each is a placeholder made from its own name.
-        public const string MESSAGE_MARGIN_POSITION = nameof(MESSAGE_MARGIN_POSITION);
-        public const string USER_DEPOSIT_CHANGED = nameof(USER_DEPOSIT_CHANGED);
-        public const string USER_DEPOSIT_REMOVED = nameof(USER_DEPOSIT_REMOVED);
-        public const string MESSAGE_ADMIN_STREAM = nameof(MESSAGE_ADMIN_STREAM);
-        public const string MESSAGE_LOGOUT_TEXT = nameof(MESSAGE_LOGOUT_TEXT);
-        public const string MARKET_WISE_PRICE_BAND_MESSAGE = nameof(MARKET_WISE_PRICE_BAND_MESSAGE);
-        public const string FO_MARKET_WISE_OPEN_HIGH_LOW_CLOSE_MESSAGE = nameof(FO_MARKET_WISE_OPEN_HIGH_LOW_CLOSE_MESSAGE);
-        public const string MARKET_SPECIFIC_MESSAGE = nameof(MARKET_SPECIFIC_MESSAGE);
-        public const string MESSAGE_CODE_ADMIN = nameof(MESSAGE_CODE_ADMIN);
-        public const string MESSAGE_INDEX_TEXT = nameof(MESSAGE_INDEX_TEXT);
+        // A code the multi-leg watch sends; no code of it is known here, so it is a placeholder
+        // made from its own name.
         public const string MESSAGE_OUT_MARKET_WATCH_TEXT = nameof(MESSAGE_OUT_MARKET_WATCH_TEXT);
     }
 }

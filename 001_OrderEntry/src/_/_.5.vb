@@ -184,7 +184,7 @@ Namespace 큕
                 ' at a time, never both.
                 TradeTickerSettings.ShowTradeTicker = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.ShowTradeTicker, CStr(False))
                 ' The default is the maximum panel count, passed as text.
-                TradeTickerSettings.NoOfPanels = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.TradeTickerNoOfPanels, TradeTicker.MAX_PANELS_IN_TRADE_TICKER.ToString())
+                TradeTickerSettings.NoOfPanels = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.TradeTickerNoOfPanels, TradeTickerSettings.MaxPanelsAllowed.ToString())
                 ' Colours are stored as ARGB integer text. The default is Color.Blue.ToArgb(),
                 ' which is -16776961.
                 TradeTickerSettings.BuyColor = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.TradeTickerBuyColor, Color.Blue.ToArgb().ToString())
@@ -193,7 +193,7 @@ Namespace 큕
                 퀚쿿.퀛().Visible = TradeTickerSettings.ShowTradeTicker
                 퀚쿿.퀎().Visible = Not TradeTickerSettings.ShowTradeTicker
 
-                MultiLegMW.MultiLegMW.ShowSymbolColor = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.ShowSymbolColor, CStr(False))
+                MultiLegMW.MWRef.ShowSymbolColor = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.ShowSymbolColor, CStr(False))
                 퀔큰 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.DefaultIndices, "")
 
                 쿾퀾 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.ResizeMainWindow, CStr(False))

@@ -19,11 +19,4 @@ Partial Class frmScripAdd
 
     Friend g_objTradingScripBL As Object
 
-    ''' <summary>The scrip add control, under the name the main module's scrip add routine reads it by.</summary>
-    Friend ReadOnly Property 큕 As ScripAddMultiLeggedDummy
-        Get
-            Return ctlScriptAdd
-        End Get
-    End Property
-
 End Class

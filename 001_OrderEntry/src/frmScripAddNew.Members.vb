@@ -19,18 +19,4 @@ Partial Class frmScripAddNew
 
     Friend mintScrips As Integer
 
-    ''' <summary>The scrip add control, under the name the main module's scrip add routine reads it by.</summary>
-    Friend ReadOnly Property 큕 As ScripAddMultiLeggedDummy
-        Get
-            Return ctlScriptAdd
-        End Get
-    End Property
-
-    ''' <summary>The multi-leg scrip add control, under the name the main module's scrip add routine reads it by.</summary>
-    Friend ReadOnly Property 퀫 As ScripAddMultiLeggedDummy
-        Get
-            Return ctlScriptAddMulti
-        End Get
-    End Property
-
 End Class

@@ -55,7 +55,7 @@ Partial Class frmNewMW
         Public Shared hasMarketWatchChanged As Object
     End Class
 
-    Friend Sub ObjectIniaitlized(ByVal sender As Object, ByVal e As EventArgs)
+    Friend Sub ObjectIniaitlized()
     End Sub
 
     Friend Sub OpenAutoOrderExcel()

@@ -809,4 +809,12 @@ Partial Class frmMultiLegMW_1
         Return Nothing
     End Function
 
+    ''' <summary>
+    ''' Opens the contract search of an exchange and market for the watch, as OpenSecuritySearch
+    ''' does for the equity market (ScriptSearch).
+    ''' </summary>
+    Public Sub OpenContractSearch(ByVal pstrExchangeId As String, ByVal pstrMarketId As String)
+        ScriptSearch(CInt(pstrExchangeId), CInt(pstrMarketId))
+    End Sub
+
 End Class

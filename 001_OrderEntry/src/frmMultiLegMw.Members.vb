@@ -235,7 +235,12 @@ Partial Class frmMultiLegMW
     Friend Sub fnSaveMutiLeg(Optional ByVal p1 As Object = Nothing)
     End Sub
 
-    Friend Sub fnScriptSearch(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing, Optional ByVal p4 As Object = Nothing)
+    ''' <summary>
+    ''' Opens the contract search for the watch: the main module's ShowScripSearchForm, under the
+    ''' name the watch calls it by.
+    ''' </summary>
+    Friend Sub fnScriptSearch(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByRef pobjSearchFormObject As Search.frmSearchContracts, ByVal pobjCallerForm As Object, ByVal pobjMdiParent As Form, ByVal pstrReceiveScripsFucnName As String, Optional ByVal pstrSymbol As String = "", Optional ByVal pstrInstrumentName As String = "", Optional ByVal pstrOptionType As String = "", Optional ByVal pstrExpiryDate As String = "", Optional ByVal pstrSeries As String = "", Optional ByVal pblnAutoRefresh As Boolean = True, Optional ByVal pblnMultiSelect As Boolean = True)
+        ShowScripSearchForm(pintExchangeId, pintMarketId, pobjSearchFormObject, pobjCallerForm, pobjMdiParent, pstrReceiveScripsFucnName, pstrSymbol, pstrInstrumentName, pstrOptionType, pstrExpiryDate, pstrSeries, pblnAutoRefresh, pblnMultiSelect)
     End Sub
 
     Friend Const FORMNAME_CONTRACT_BSEEGR As String = "FORMNAME_CONTRACT_BSEEGR"

@@ -619,7 +619,12 @@ Partial Class frmMultiLegMW_1
         End Get
     End Property
 
-    Friend Sub ScriptSearch(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
+    ''' <summary>
+    ''' Opens the contract search of an exchange and market for the watch, as the multi-leg watch
+    ''' does (the main module's ShowScripSearchForm); the chosen scrips come back to the watch.
+    ''' </summary>
+    Friend Sub ScriptSearch(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer)
+        ShowScripSearchForm(pintExchangeId, pintMarketId, mTSearch, Me, Me.ParentForm, "ScripSearch", "", "", "", "", "", False, True)
     End Sub
 
     Friend Const SDIFORMS As String = "SDIFORMS"

@@ -73,7 +73,12 @@ Partial Class frmNewMW
     Friend Sub SaveSymbolSettings(Optional ByVal p1 As Object = Nothing)
     End Sub
 
-    Friend Sub ScriptSearch(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
+    ''' <summary>
+    ''' Opens the contract search of an exchange and market for the watch, as the multi-leg watch
+    ''' does (the main module's ShowScripSearchForm); the chosen scrips come back to the watch.
+    ''' </summary>
+    Friend Sub ScriptSearch(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer)
+        ShowScripSearchForm(pintExchangeId, pintMarketId, mobjSearchedScriptSearchForm, Me, Me.ParentForm, "ScripSearch", "", "", "", "", "", False, True)
     End Sub
 
     Friend Sub SendOpenBroadcastMsg()

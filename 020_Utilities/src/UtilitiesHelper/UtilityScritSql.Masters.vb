@@ -3,47 +3,10 @@ Imports Infrastructure
 
 Namespace UtilitiesHelper
     ''' <summary>
-    ''' The masters connection and the script look-ups by symbol of the SQL Server masters, as the
+    ''' The script look-ups by symbol of the SQL Server masters, as the
     ''' main program calls them on UtilityScript's twin.
     ''' </summary>
     Partial Public Class UtilityScritSql
-
-        ''' <summary>Opens the masters database on the SQL Server (DATABASE_MASTERS).</summary>
-        Public Function ConnectMasters() As Boolean
-            Try
-                Return LocalDbUtilitySQL.OpenDatabase(mobjMastersConnection, Constants.General.DATABASE_MASTERS)
-            Catch ex As Exception
-                Logger.WriteLog("UtilityScritSql.ConnectMasters: " & ex.Message)
-                Return False
-            End Try
-        End Function
-
-        Public Sub DisConnectMasters()
-            If mobjMastersConnection IsNot Nothing Then
-                mobjMastersConnection.Close()
-                mobjMastersConnection = Nothing
-            End If
-            mobjFields = Nothing
-        End Sub
-
-        ''' <summary>The table and column names are read again at the next look-up.</summary>
-        Public Sub InitializeCollections()
-            mobjFields = Nothing
-        End Sub
-
-        ''' <summary>Reads the table and column names of one exchange and market.</summary>
-        Public Sub Initialize(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer)
-            If mobjMastersConnection Is Nothing AndAlso Not ConnectMasters() Then Exit Sub
-            If mobjFields Is Nothing Then mobjFields = New MyContractFieldControllerSQL(mobjMastersConnection)
-            mobjFields.GetMyContractFieldNames(pintExchangeId, pintMarketId)
-        End Sub
-
-        ''' <summary>The servlets that go over HTTPS, the same whichever masters database is used.</summary>
-        Public ReadOnly Property SecureServlets() As Hashtable
-            Get
-                Return UtilityScript.GetInstance.SecureServlets
-            End Get
-        End Property
 
         ''' <summary>
         ''' The script of an exchange and market with the given symbol, instrument, expiry (the

@@ -42,6 +42,20 @@ Public Class MultiLegMW
     Public Property IsActive As Boolean = True
     Public Property ShowHeader As Boolean = True
     Public Property FillStyle As GridConstants.FillStyleBorder = GridConstants.FillStyleBorder.FILLBACKGROUND
+    ''' <summary>
+    ''' How a changed cell is marked: StopAllChangeEffect marks none; the others each leave out one
+    ''' mark of FillStyle (the filled background, the text colour on it, the text colour alone, the
+    ''' border). ReqCommaInMWValues shows numbers with thousands separators. DisallowEventsOnControl
+    ''' chooses rows without telling the screen (RowMoved).
+    ''' </summary>
+    Public Property StopAllChangeEffect As Boolean
+    Public Property StopBackGroundFill As Boolean
+    Public Property StopForeGroundFill As Boolean
+    Public Property StopForeGroundFontFill As Boolean
+    Public Property StopBackGroundBorderFill As Boolean
+    Public Property StopForeGroundBorederFill As Boolean
+    Public Property ReqCommaInMWValues As Boolean
+    Public Property DisallowEventsOnControl As Boolean
 
     Public Property GridFont As Font = New Font(FontFamily.GenericSansSerif, 8.25!)
     Public Property GridBGColor As Color = Color.Black
@@ -270,7 +284,7 @@ Public Class MultiLegMW
         Dim lobjData As MWData = Cell(pintRow, pintCol)
         Dim lobjBack As Color = If(pintRow = CurRow, If(pintCol = CurCol, CellSelectBGColor, RowSelectBGColor), GridBGColor)
         Dim lobjFore As Color = If(pintRow = CurRow, Color.Black, GridFGColor)
-        If lobjData IsNot Nothing Then
+        If lobjData IsNot Nothing AndAlso Not StopAllChangeEffect Then
             Dim lobjFill, lobjFont As Color
             Select Case lobjData.State
                 Case GridConstants.CellState.CELL_STATE_UP, GridConstants.CellState.Up, GridConstants.CellState.HIGH
@@ -280,28 +294,33 @@ Public Class MultiLegMW
                 Case Else
                     lobjFill = lobjBack : lobjFont = lobjFore
             End Select
-            If FillStyle = GridConstants.FillStyleBorder.ONLYFONTCOLOR Then
-                lobjFore = lobjFont
-            ElseIf FillStyle = GridConstants.FillStyleBorder.FILLBACKGROUND AndAlso lobjFill <> lobjBack Then
+            If FillStyle = GridConstants.FillStyleBorder.FILLBACKGROUND AndAlso lobjFill <> lobjBack AndAlso Not StopBackGroundFill Then
                 lobjBack = lobjFill
-                lobjFore = CellUpFillFGColor
-            Else
+                If Not StopForeGroundFill Then lobjFore = CellUpFillFGColor
+            ElseIf Not StopForeGroundFontFill Then
                 lobjFore = lobjFont
             End If
         End If
         Using lobjBrush As New SolidBrush(lobjBack)
             pobjGraphics.FillRectangle(lobjBrush, pobjBounds)
         End Using
-        If FillStyle = GridConstants.FillStyleBorder.FILLBORDER AndAlso lobjData IsNot Nothing AndAlso lobjFore <> GridFGColor Then
+        If FillStyle = GridConstants.FillStyleBorder.FILLBORDER AndAlso lobjData IsNot Nothing AndAlso lobjFore <> GridFGColor AndAlso Not (StopBackGroundBorderFill OrElse StopForeGroundBorederFill) Then
             Using lobjBorder As New Pen(lobjFore, 2)
                 pobjGraphics.DrawRectangle(lobjBorder, Rectangle.Inflate(pobjBounds, -1, -1))
             End Using
         End If
         If lobjData IsNot Nothing AndAlso lobjData.Value IsNot Nothing Then
-            TextRenderer.DrawText(pobjGraphics, lobjData.Value, GridFont, pobjBounds, lobjFore,
+            TextRenderer.DrawText(pobjGraphics, CellText(lobjData.Value), GridFont, pobjBounds, lobjFore,
                                   If(IsNumeric(lobjData.Value), TextFormatFlags.Right, TextFormatFlags.Left) Or TextFormatFlags.VerticalCenter Or TextFormatFlags.EndEllipsis)
         End If
     End Sub
+
+    Private Function CellText(ByVal pstrValue As String) As String
+        Dim ldecValue As Decimal
+        If Not ReqCommaInMWValues OrElse Not Decimal.TryParse(pstrValue, Globalization.NumberStyles.Number, Globalization.CultureInfo.InvariantCulture, ldecValue) Then Return pstrValue
+        Dim lintDot As Integer = pstrValue.IndexOf("."c)
+        Return ldecValue.ToString("N" & If(lintDot < 0, 0, pstrValue.Length - lintDot - 1), Globalization.CultureInfo.InvariantCulture)
+    End Function
 #End Region
 
 #Region "Choosing and ordering rows"
@@ -313,7 +332,7 @@ Public Class MultiLegMW
         CurCol = Math.Max(0, Math.Min(pintCol, MaxCol - 1))
         RePaintRow(lintOldRow)
         RePaintRow(CurRow)
-        RaiseEvent RowMoved(CurRow)
+        If Not DisallowEventsOnControl Then RaiseEvent RowMoved(CurRow)
     End Sub
 
     ''' <summary>Moves the row at pintFrom to pintTo, the rows between moving up or down by one.</summary>

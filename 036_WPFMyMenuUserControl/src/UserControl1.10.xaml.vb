@@ -341,18 +341,4 @@ Partial Public Class UserControl1
 
     End Sub
 
-    ''' <summary>
-    ''' Keeps the folder the quick menus are written under and makes the quick links' context menu,
-    ''' whose one entry removes the link last clicked.
-    ''' </summary>
-    Public Sub CreateContexMenu(ByVal pstrOutputFolder As String)
-        _outputFolder = pstrOutputFolder
-        _contextMenu = New RibbonContextMenu
-        Dim lobjRemove As New Microsoft.Windows.Controls.Ribbon.RibbonMenuItem
-        lobjRemove.Name = StringTable.RemoveLinkMenuName()
-        lobjRemove.Header = StringTable.RemoveLinkMenuHeader()
-        AddHandler lobjRemove.Click, AddressOf mnuRemoveQuickLinks
-        _contextMenu.Items.Add(lobjRemove)
-    End Sub
-
 End Class

@@ -490,6 +490,27 @@ Namespace UtilitiesHelper
             Return lobjScripts
         End Function
 
+        ''' <summary>
+        ''' The option contracts of a symbol: those of one shown expiry date, or, with no expiry, those
+        ''' of one stored strike price (0: any). A contract with no option type is no option.
+        ''' </summary>
+        Public Function GetOptionContracts(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrSymbol As String, _
+                                           ByVal pstrExpiryDate As String, ByVal plngStrikePrice As Long) As ScriptCollection
+            Dim lobjScripts As New ScriptCollection
+            Dim lobjFields As MyContractFieldName = Fields(pintExchangeId, pintMarketId)
+            If lobjFields Is Nothing Then Return lobjScripts
+            Try
+                For Each lobjRow As DataRow In Query("SELECT *", lobjFields, Nothing, lobjFields.Symbol, NullIfEmpty(pstrSymbol), _
+                        lobjFields.DisplayExpiryDate, NullIfEmpty(pstrExpiryDate), lobjFields.StrikePrice, If(plngStrikePrice = 0, Nothing, CObj(plngStrikePrice))).Rows
+                    Dim lobjContract As ContractBase = TryCast(MakeScript(lobjRow, lobjFields, pintExchangeId, pintMarketId), ContractBase)
+                    If lobjContract IsNot Nothing AndAlso Not String.IsNullOrWhiteSpace(lobjContract.OptionType) Then lobjScripts.Add(lobjContract)
+                Next
+            Catch ex As Exception
+                Logger.WriteLog("UtilityScript.GetOptionContracts: " & ex.Message)
+            End Try
+            Return lobjScripts
+        End Function
+
         ''' <summary>The securities of an equity search; the masters hold no group column.</summary>
         Public Function GetSecurities(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrGroup As String, _
                                       ByVal pstrInstrumentName As String, ByVal pstrSymbol As String, ByVal pstrToken As String, _

@@ -33,6 +33,20 @@ Public Class BusinessLogic
 
 End Class
 
+''' <summary>The session's business logic that the integrated order entry windows fall back to.</summary>
+Public Class IntegratedOrderEntry
+    Public Shared ReadOnly Property BusinessLogic As BusinessLogic
+        Get
+            Return Global.Utilities.BusinessLogic.GetInstance()
+        End Get
+    End Property
+End Class
+
+''' <summary>The futures order entry's: the same session business logic.</summary>
+Public Class IntegratedOrderEntryFuture
+    Inherits IntegratedOrderEntry
+End Class
+
 ''' <summary>One sub-user or client of the signed-in user.</summary>
 <Serializable()>
 Public Class UserDetails

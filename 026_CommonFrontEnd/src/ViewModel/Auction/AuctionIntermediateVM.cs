@@ -16,8 +16,14 @@ using CommonFrontEnd.Global;
 
 namespace CommonFrontEnd.ViewModel.Auction
 {
+    // The type whose handle the hidden string table reads its texts by; the table's data is not in the tree.
+    using b = t;
+
     public class AuctionIntermediateVM : BaseViewModel
     {
+        // The type whose handle keys this view model's entries of the string table t.
+        private sealed class b { }
+
         private string _addSubRate;
         private string _titleAuctionIntermediate = Resource_StringDecryption.STR_INTERMEDIATE_MODIFY;
         private AuctionIntermediateModel _selectedIntermediate;

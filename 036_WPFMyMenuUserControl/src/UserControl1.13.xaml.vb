@@ -45,20 +45,6 @@ Partial Public Class UserControl1
 
     End Sub
 
-    ''' <summary>
-    ''' Keeps the folder the menus' files are written under and makes the links' context menu, whose
-    ''' one entry removes the link last focused.
-    ''' </summary>
-    Public Sub CreateContexMenu(ByVal pstrOutputFolder As String)
-        _outputFolder = pstrOutputFolder
-        _contextMenu = New RibbonContextMenu
-        Dim lobjRemove As New RibbonMenuItem
-        lobjRemove.Name = StringTable.RemoveLinkMenuName()
-        lobjRemove.Header = StringTable.RemoveLinkMenuHeader()
-        AddHandler lobjRemove.Click, AddressOf mnuRemoveQuickLink_Click
-        _contextMenu.Items.Add(lobjRemove)
-    End Sub
-
 
     ''Windows in ApplicationMenuItems
     Public Sub AddOpenWindows(ByVal pstrWindowName As String, ByVal pstrHeader As String)

@@ -47,46 +47,6 @@ Namespace UtilitiesHelper
             End Try
         End Function
 
-        ''' <summary>
-        ''' The script of an exchange and market with the given symbol, instrument, expiry (the stored
-        ''' number), strike (stored), option type and series; an empty part is not compared.
-        ''' </summary>
-        Public Function GetScript(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrSymbol As String, _
-                                  ByVal pstrInstrumentName As String, ByVal pstrExpiryDate As String, ByVal pstrStrikePrice As String, _
-                                  ByVal pstrOptionType As String, Optional ByVal pstrSeries As String = "") As IScript
-            Try
-                If Not ConnectMasters() Then Return Nothing
-                If mobjFields Is Nothing Then mobjFields = New MyContractFieldControllerSQL(mobjMastersConnection)
-                Dim lobjFields As MyContractFieldName = mobjFields.GetMyContractFieldNames(pintExchangeId, pintMarketId)
-                If lobjFields Is Nothing Then Return Nothing
-                Dim lstrParts() As String = {lobjFields.Symbol, pstrSymbol, lobjFields.InstrumentName, pstrInstrumentName, lobjFields.ExpiryDate, pstrExpiryDate,
-                                             lobjFields.StrikePrice, pstrStrikePrice, lobjFields.OptionType, pstrOptionType, lobjFields.Series, pstrSeries}
-                Using lobjCommand As SqlCommand = mobjMastersConnection.CreateCommand()
-                    Dim lobjWhere As New List(Of String)
-                    For lintIndex As Integer = 0 To lstrParts.Length - 2 Step 2
-                        If String.IsNullOrWhiteSpace(lstrParts(lintIndex)) OrElse IsNumeric(lstrParts(lintIndex)) OrElse String.IsNullOrWhiteSpace(lstrParts(lintIndex + 1)) Then Continue For
-                        lobjWhere.Add(lstrParts(lintIndex).Trim & " = @p" & lintIndex)
-                        lobjCommand.Parameters.AddWithValue("@p" & lintIndex, lstrParts(lintIndex + 1).Trim)
-                    Next
-                    lobjCommand.CommandText = "SELECT TOP 1 * FROM " & lobjFields.TableName.Trim & If(lobjWhere.Count > 0, " WHERE " & String.Join(" AND ", lobjWhere), "")
-                    Dim lobjTable As New DataTable
-                    Using lobjAdapter As New SqlDataAdapter(lobjCommand)
-                        lobjAdapter.Fill(lobjTable)
-                    End Using
-                    If lobjTable.Rows.Count = 0 Then Return Nothing
-                    Return UtilityScript.GetInstance.MakeScript(lobjTable.Rows(0), lobjFields, pintExchangeId, pintMarketId)
-                End Using
-            Catch ex As Exception
-                Logger.WriteLog("UtilityScritSql.GetScript: " & ex.Message)
-                Return Nothing
-            End Try
-        End Function
-
-        ''' <summary>The script of an exchange and market with the given symbol and series.</summary>
-        Public Function GetScript(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrSymbol As String, ByVal pstrSeries As String) As IScript
-            Return GetScript(pintExchangeId, pintMarketId, pstrSymbol, "", "", "", "", pstrSeries)
-        End Function
-
         ''' <summary>The open connection to the masters database on the SQL Server, Nothing before the first look-up.</summary>
         Public Shared ReadOnly Property MastersConnection() As SqlConnection
             Get

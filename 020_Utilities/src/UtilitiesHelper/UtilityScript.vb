@@ -491,6 +491,15 @@ Namespace UtilitiesHelper
         End Function
 
         ''' <summary>
+        ''' The contract of an equity symbol in a derivative market with the nearest expiry (its lot is
+        ''' the symbol's derivative lot), Nothing when the market holds none.
+        ''' </summary>
+        Public Function GetFOScriptfromEqSym(ByVal pintExchangeId As Integer, ByVal pstrSymbol As String, ByVal pintMarketId As Integer) As ContractBase
+            Return (From lobjContract In SearchScripts(pintExchangeId, pintMarketId, pstrSymbol).Cast(Of Object)().OfType(Of ContractBase)()
+                    Order By lobjContract.ExpiryDate Select lobjContract).FirstOrDefault
+        End Function
+
+        ''' <summary>
         ''' The option contracts of a symbol: those of one shown expiry date, or, with no expiry, those
         ''' of one stored strike price (0: any). A contract with no option type is no option.
         ''' </summary>

@@ -266,8 +266,8 @@ Namespace OrderEntry
 
                         MyBase.Hide()
                         If m_blnShowOrderDetails = True Then
-                            If m_objOrderDetails IsNot Nothing Then
-                                m_objOrderDetails.Close()
+                            If m_frmOrderDetails IsNot Nothing Then
+                                m_frmOrderDetails.Close()
                             End If
                         End If
 
@@ -444,11 +444,11 @@ Namespace OrderEntry
             Else
                 arrPreviousChangedColumns = ArbitrageGetChangedDetails(m_ArbChangedOrderDetails)
             End If
-            m_objOrderDetails = New frmOrderDetails(m_arrColCaption, m_ArrColData, arrPreviousChangedColumns)
+            m_frmOrderDetails = New frmOrderDetails(m_arrColCaption, m_ArrColData, arrPreviousChangedColumns)
             ' Opened as an MDI child of the parent form; SetSize is called after Show.
-            m_objOrderDetails.MdiParent = Me.ParentForm
-            m_objOrderDetails.Show()
-            m_objOrderDetails.SetSize()
+            m_frmOrderDetails.MdiParent = Me.ParentForm
+            m_frmOrderDetails.Show()
+            m_frmOrderDetails.SetSize()
         End Sub
 
         ''' <summary>

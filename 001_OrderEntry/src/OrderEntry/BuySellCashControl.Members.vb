@@ -353,6 +353,12 @@ Partial Class BuySellCashControl
 
     Friend m_blnShowOrderDetails As Boolean
 
+    ''' <summary>
+    ''' The order details window that the panel opens after an order goes (m_objOrderDetails is the
+    ''' changed-details record of an edited order).
+    ''' </summary>
+    Private m_frmOrderDetails As frmOrderDetails
+
     Friend ReadOnly Property m_cmbClientType As GUI.cmpCombobox
         Get
             Return cmbClientType

@@ -26,7 +26,8 @@ Partial Public Class BuySellFuturesControl
 
 #Region "Get Set Propert"
 #Region "OrderInfo"
-    ' OrderInfo is the property of BuySellFuturesControl.vb (one member, built once).
+    ' OrderInfo is the property of BuySellFuturesControl.vb (one member, built once); this file's
+    ' contract fields are read from the contract selector (ContractControl).
 #End Region
 #End Region
 
@@ -49,13 +50,13 @@ Partial Public Class BuySellFuturesControl
                     ' price, long expiry date, then the contract. The expiry and strike must be
                     ' converted before GetScript can match the contract.
                     If mdiBoltPlus.UseNewOrderEntry = True OrElse mdiBoltPlus.bOrderEntryReconnected = True Then
-                        sStrikePrice = Utilities.UtilitiesHelper.UtilityScritSql.GetActualStrikePrice(OrderInfo.DisplayStrikePrice, OrderInfo.MarketId)
-                        sExpiryDate = mdiBoltPlus.oBusinessLogicSql.GetLongExpiryDateForScript(OrderInfo.ExchangeId, OrderInfo.ExpiryDate, OrderInfo.MarketId)
-                        ScriptData = mdiBoltPlus.oBusinessLogicSql.GetScript(OrderInfo.ExchangeId, OrderInfo.MarketId, OrderInfo.Symbol, OrderInfo.InstrumentName, sExpiryDate, sStrikePrice, OrderInfo.OptionType)
+                        sStrikePrice = Utilities.UtilitiesHelper.UtilityScritSql.GetActualStrikePrice(ContractControl.DisplayStrikePrice, ContractControl.MarketId)
+                        sExpiryDate = mdiBoltPlus.oBusinessLogicSql.GetLongExpiryDateForScript(ContractControl.ExchangeId, ContractControl.ExpiryDate, ContractControl.MarketId)
+                        ScriptData = mdiBoltPlus.oBusinessLogicSql.GetScript(ContractControl.ExchangeId, ContractControl.MarketId, ContractControl.Symbol, ContractControl.InstrumentName, sExpiryDate, sStrikePrice, ContractControl.OptionType)
                     Else
-                        sStrikePrice = Utilities.UtilitiesHelper.UtilityScript.GetActualStrikePrice(OrderInfo.DisplayStrikePrice, OrderInfo.MarketId)
-                        sExpiryDate = oBusinessLogic.ScriptDetails.GetLongExpiryDateForScript(OrderInfo.ExchangeId, OrderInfo.ExpiryDate, OrderInfo.MarketId)
-                        ScriptData = oBusinessLogic.ScriptDetails.GetScript(OrderInfo.ExchangeId, OrderInfo.MarketId, OrderInfo.Symbol, OrderInfo.InstrumentName, sExpiryDate, sStrikePrice, OrderInfo.OptionType)
+                        sStrikePrice = Utilities.UtilitiesHelper.UtilityScript.GetActualStrikePrice(ContractControl.DisplayStrikePrice, ContractControl.MarketId)
+                        sExpiryDate = oBusinessLogic.ScriptDetails.GetLongExpiryDateForScript(ContractControl.ExchangeId, ContractControl.ExpiryDate, ContractControl.MarketId)
+                        ScriptData = oBusinessLogic.ScriptDetails.GetScript(ContractControl.ExchangeId, ContractControl.MarketId, ContractControl.Symbol, ContractControl.InstrumentName, sExpiryDate, sStrikePrice, ContractControl.OptionType)
                     End If
 
                     If Not ScriptData Is Nothing Then
@@ -266,10 +267,10 @@ Partial Public Class BuySellFuturesControl
         txtVolume.Enabled = pblnEnable
         ' Price is left as it is for SLB and for MKT or SLM orders, so a market order never gets
         ' its price box re-enabled.
-        If OrderInfo.MarketId <> MKT_SLB_VALUE AndAlso cboOrderType.Text <> ORDER_TYPE_MKT AndAlso cboOrderType.Text <> ORDER_TYPE_SLM Then
+        If ContractControl.MarketId <> MKT_SLB_VALUE AndAlso cboOrderType.Text <> ORDER_TYPE_MKT AndAlso cboOrderType.Text <> ORDER_TYPE_SLM Then
             txtPrice.Enabled = pblnEnable
         End If
-        If OrderInfo.MarketId = MKT_SLB_VALUE Then
+        If ContractControl.MarketId = MKT_SLB_VALUE Then
             txtStoploss.Text = CONSPLUS.NULL
             txtStoploss.Enabled = False
         Else
@@ -336,20 +337,20 @@ Partial Public Class BuySellFuturesControl
         ' Strike price and option type are hidden only for NMCE. Exchanges not listed here keep
         ' their current flags.
         If (strSelectedScriptExchangeId = EX_NSE_VALUE AndAlso strSelectedScriptMarketId <> MKT_COMMODITIES_VALUE) OrElse strSelectedScriptExchangeId = EX_ZALVITRO_VALUE Then
-            Me.OrderInfo.ShowStrikePrice = True
-            Me.OrderInfo.ShowOptionType = True
+            Me.ContractControl.ShowStrikePrice = True
+            Me.ContractControl.ShowOptionType = True
 
         ElseIf strSelectedScriptExchangeId = EX_NCDEX_VALUE Then
-            Me.OrderInfo.ShowStrikePrice = True
-            Me.OrderInfo.ShowOptionType = True
+            Me.ContractControl.ShowStrikePrice = True
+            Me.ContractControl.ShowOptionType = True
 
         ElseIf strSelectedScriptExchangeId = EX_NMCE_VALUE Then
-            Me.OrderInfo.ShowStrikePrice = False
-            Me.OrderInfo.ShowOptionType = False
+            Me.ContractControl.ShowStrikePrice = False
+            Me.ContractControl.ShowOptionType = False
 
         ElseIf strSelectedScriptExchangeId = EX_MCX_VALUE OrElse (strSelectedScriptExchangeId = EX_NSE_VALUE AndAlso strSelectedScriptMarketId = MKT_COMMODITIES_VALUE) OrElse strSelectedScriptExchangeId = EX_DGCX_VALUE Then
-            Me.OrderInfo.ShowStrikePrice = True
-            Me.OrderInfo.ShowOptionType = True
+            Me.ContractControl.ShowStrikePrice = True
+            Me.ContractControl.ShowOptionType = True
         End If
         If oDerivativesOrderEntry.Mode <> 2 Then
             cmbSearchBackOfficeId.Enabled = True
@@ -359,8 +360,8 @@ Partial Public Class BuySellFuturesControl
     Private Sub ManageControlsForZALRORO(ByVal pblnEnable As Boolean)
         txtVolume.Enabled = pblnEnable
         ' The contract details stay disabled whatever pblnEnable is.
-        OrderInfo.Enabled = False
-        If OrderInfo.MarketId <> MKT_SLB_VALUE Then
+        ContractControl.Enabled = False
+        If ContractControl.MarketId <> MKT_SLB_VALUE Then
             ' In mode 2 an order type must be selected, or SelectedItem.ToString throws to the
             ' caller, because there is no Try here.
             If oDerivativesOrderEntry.Mode = 2 AndAlso cboOrderType.SelectedItem.ToString = ORDER_TYPE_MKT Then
@@ -368,7 +369,7 @@ Partial Public Class BuySellFuturesControl
                 txtPrice.Enabled = pblnEnable
             End If
         End If
-        If OrderInfo.MarketId = MKT_SLB_VALUE Then
+        If ContractControl.MarketId = MKT_SLB_VALUE Then
             txtStoploss.Text = CONSPLUS.NULL
             txtStoploss.Enabled = False
         Else
@@ -410,14 +411,14 @@ Partial Public Class BuySellFuturesControl
             txtTriggerPrice.Enabled = False
         End If
         Me.txtTotalOrderValue.Enabled = pblnEnable
-        If OrderInfo.ExchangeId = EX_MCX_VALUE AndAlso OrderInfo.MarketId = MKT_COMMODITIES_VALUE AndAlso cboOrderType.Text = ORDER_TYPE_LIMIT Then
+        If ContractControl.ExchangeId = EX_MCX_VALUE AndAlso ContractControl.MarketId = MKT_COMMODITIES_VALUE AndAlso cboOrderType.Text = ORDER_TYPE_LIMIT Then
             txtMarketProtection.Text = CONSPLUS.NULL
             txtMarketProtection.Enabled = False
         Else
         End If
         ' This comes last so that OCO on ZALVITRO outside SLB enables market protection even when the
         ' controls are being disabled.
-        If OrderInfo.ExchangeId = EX_ZALVITRO_VALUE AndAlso OrderInfo.MarketId <> MKT_SLB_VALUE Then
+        If ContractControl.ExchangeId = EX_ZALVITRO_VALUE AndAlso ContractControl.MarketId <> MKT_SLB_VALUE Then
             If cboOrderType.Text = ORDER_TYPE_OCO Then
                 txtMarketProtection.Enabled = True
             End If
@@ -432,18 +433,18 @@ Partial Public Class BuySellFuturesControl
 
     Private Sub SetBuySellLabel()
         ' Layout is suspended so that the colour and button text changes land in one redraw.
-        Me.OrderInfo.SuspendLayout()
+        Me.ContractControl.SuspendLayout()
         If oDerivativesOrderEntry.BuySellIndicator.ToUpper = BUY.ToUpper Then
             Dim mycolor As String = OrderEntryConstants.BUY_BLUE_COLOR
             ' Colours are reapplied unless the panel's colour name already equals Navy for buy or
             ' Red for sell.
             If BackColor.Name <> Color.Navy.Name Then
                 Me.BackColor = ColorTranslator.FromHtml(mycolor)
-                Me.OrderInfo.BackColor = ColorTranslator.FromHtml(mycolor)
+                Me.ContractControl.BackColor = ColorTranslator.FromHtml(mycolor)
             End If
             ' Spread contracts get the spread label on the Send button. An indicator that is
             ' neither buy nor sell leaves both colour and label unchanged.
-            If Me.OrderInfo.InstrumentName.Contains(OrderEntryConstants.SPREAD) Then
+            If Me.ContractControl.InstrumentName.Contains(OrderEntryConstants.SPREAD) Then
                 Me.cmdSend.Text = OrderEntryLabels.LBL_SPREAD_BUY
             Else
                 Me.cmdSend.Text = CONSPLUS.BUY
@@ -452,9 +453,9 @@ Partial Public Class BuySellFuturesControl
             Dim mycolor As String = OrderEntryConstants.SELL_RED_COLOR
             If BackColor.Name <> Color.Red.Name Then
                 Me.BackColor = ColorTranslator.FromHtml(mycolor)
-                Me.OrderInfo.BackColor = ColorTranslator.FromHtml(mycolor)
+                Me.ContractControl.BackColor = ColorTranslator.FromHtml(mycolor)
             End If
-            If Me.OrderInfo.InstrumentName.Contains(OrderEntryConstants.SPREAD) Then
+            If Me.ContractControl.InstrumentName.Contains(OrderEntryConstants.SPREAD) Then
                 Me.cmdSend.Text = OrderEntryLabels.LBL_SPREAD_SELL
             Else
                 Me.cmdSend.Text = CONSPLUS.SELL
@@ -466,7 +467,7 @@ Partial Public Class BuySellFuturesControl
                 Me.cmbSearchBackOfficeId.DataSource = Nothing
             End If
         End If
-        Me.OrderInfo.ResumeLayout()
+        Me.ContractControl.ResumeLayout()
     End Sub
 
 

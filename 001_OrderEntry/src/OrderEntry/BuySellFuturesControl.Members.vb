@@ -202,7 +202,14 @@ Partial Class BuySellFuturesControl
 
     Friend Const constZeroDecimalDigits As String = "constZeroDecimalDigits"
 
-    Friend ContractControl As Object
+    ''' <summary>
+    ''' The contract selector of the designer, under the name the panel's set-up code reads it by.
+    ''' </summary>
+    Friend ReadOnly Property ContractControl As ContractSelector.ContractSelector
+        Get
+            Return cmpContractSelector
+        End Get
+    End Property
 
     Friend currentContract As Object
 

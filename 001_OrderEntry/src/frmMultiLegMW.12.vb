@@ -368,11 +368,11 @@ Partial Public Class frmMultiLegMW
 
     End Sub
 
-    Private Shared Sub SendOpenBroadcastMsgOnGoTo(ByVal e As Object, ByVal m As Timers.ElapsedEventArgs)
+    Private Shared Sub SendOpenBroadcastMsgOnGoTo(Optional ByVal e As Object = Nothing, Optional ByVal m As Timers.ElapsedEventArgs = Nothing)
 
         ' Stopped first so several quick imports or GoTo adds cause one refresh of the other
-        ' watches.
-        tmrReadCSVTime.Stop()
+        ' watches; the GoTo and import paths call it directly, with no timer made.
+        tmrReadCSVTime?.Stop()
 
         RefreshOtherMarketWatches()
 

@@ -694,12 +694,12 @@ Partial Public Class frmMultiLegMW_1
                 ' copied in another window add nothing here.
                 If mfrmMultiLegMWCopy IsNot Nothing AndAlso mblnIsCopyMode = False Then
                     If mfrmMultiLegMWCopy.Handle.GetHashCode = Handle.GetHashCode Then
-                        Me.MultiLegMW1.MoveRow(mintRowNo, Me.MultiLegMW1.CurRow)
+                        Me.MultiLegMW1.OnRowShifted(mintRowNo, Me.MultiLegMW1.CurRow)
                     End If
 
                 ElseIf Not mfrmMultiLegMWCopy Is Nothing AndAlso mblnIsCopyMode = True Then
                     If mfrmMultiLegMWCopy.Handle.GetHashCode = Handle.GetHashCode Then
-                        Me.MultiLegMW1.MoveRow(mintRowNo, Me.MultiLegMW1.CurRow)
+                        Me.MultiLegMW1.OnRowShifted(mintRowNo, Me.MultiLegMW1.CurRow)
                     End If
 
                 End If

@@ -551,10 +551,11 @@ Partial Class frmMultiLegMW_1
 
     Friend mstrWaitWhileDataLoaded As String = String.Empty
 
-    Friend Sub mTimerElapsedEvent(ByVal sender As Object, ByVal e As EventArgs)
+    ''' <summary>The handlers of the window class's shared timers (bound in its Shared Sub New; nothing starts the timers).</summary>
+    Friend Shared Sub mTimerElapsedEvent(ByVal sender As Object, ByVal e As EventArgs)
     End Sub
 
-    Friend Sub mtmrGreekRefreshTimer_Elapsed(ByVal sender As Object, ByVal e As EventArgs)
+    Friend Shared Sub mtmrGreekRefreshTimer_Elapsed(ByVal sender As Object, ByVal e As EventArgs)
     End Sub
 
     ''' <summary>The window's multi-leg grid (the designer's ctlMarketWatch).</summary>

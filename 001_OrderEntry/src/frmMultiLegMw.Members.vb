@@ -955,4 +955,20 @@ Partial Class frmMultiLegMW
     ''' <summary>Whether the market watches show their title bar (the user's setting, shared by all of them).</summary>
     Public Shared Property SHOW_TITLE_BAR As Boolean
 
+    ''' <summary>
+    ''' The multi-leg grid of the watch, under the names the main window hides and shows it by
+    ''' (LinkGrd, MultiLegUC): the host of its WPF grid, the one control the form holds.
+    ''' </summary>
+    Friend ReadOnly Property LinkGrd As System.Windows.Forms.Integration.ElementHost
+        Get
+            Return elementHostComplexOrders
+        End Get
+    End Property
+
+    Friend ReadOnly Property MultiLegUC As System.Windows.Forms.Integration.ElementHost
+        Get
+            Return elementHostComplexOrders
+        End Get
+    End Property
+
 End Class

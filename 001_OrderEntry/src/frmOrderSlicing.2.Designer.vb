@@ -30,7 +30,7 @@ Partial Class frmOrderSlicing
         Me.cmbPutCallAmerican = New GUI.cmpCombobox(Me.components)
         Me.txtMultiplier = New GUI.cmpTextbox(Me.components)
         Me.lblMultiplier = New GUI.cmpLabel(Me.components)
-        Me.cmbSeries = New GUI.cmpCombobox(Me.components)
+        Me.cmbSeries = New GUI.AutoCompleteTextBox()
         Me.txtToken = New GUI.cmpTextbox(Me.components)
         Me.lblToken = New GUI.cmpLabel(Me.components)
         Me.cmbExpiryDate = New GUI.cmpCombobox(Me.components)
@@ -1143,7 +1143,7 @@ Partial Class frmOrderSlicing
     Friend WithEvents cmbInstrumentType As GUI.AutoCompleteTextBox
     Friend WithEvents cmbMarket As GUI.cmpCombobox
     Friend WithEvents cmbPutCallAmerican As GUI.cmpCombobox
-    Friend WithEvents cmbSeries As GUI.cmpCombobox
+    Friend WithEvents cmbSeries As GUI.AutoCompleteTextBox
     Friend WithEvents cmbTotalQuantityType As GUI.cmpCombobox
     Friend WithEvents ContractSelector As Global.ContractSelector.ContractSelector
     Friend WithEvents dtpValidDTForLimitOrder As System.Windows.Forms.DateTimePicker

@@ -19,4 +19,18 @@ Partial Class frmScripAddNew
 
     Friend mintScrips As Integer
 
+    ''' <summary>The scrip bar's controls under the names the multi-leg watch sets its market watch id on:
+    ''' spdScrips the single-leg control, spdScripsLeg0 the multi-leg one.</summary>
+    Friend ReadOnly Property spdScrips As ScripAddMultiLeggedDummy
+        Get
+            Return ctlScriptAdd
+        End Get
+    End Property
+
+    Friend ReadOnly Property spdScripsLeg0 As ScripAddMultiLeggedDummy
+        Get
+            Return ctlScriptAddMulti
+        End Get
+    End Property
+
 End Class

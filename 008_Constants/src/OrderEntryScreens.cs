@@ -45,6 +45,16 @@ namespace Constants
 
     public static class Values
     {
+        // The DP transfer window: its name and title, the address of the depository's page on
+        // the application server, and the setting that opens it in the system's browser.
+        public const String frmDPTransfer_Name = "frmDPTransfer";
+        public const String frmDPTransfer_Text = "DP Transfer";
+        public const String frmDPTransfer_ctlWebBrowser_OcxState = "ctlWebBrowser.OcxState";
+        public const String Setting_Key_IsReportInExternalBrowser = "IsReportInExternalBrowser";
+        public const String LinkHttp = "http://";
+        public const String LinkHttps = "https://";
+        public const String LinkCustom = "/";
+
         public static class Flags
         {
             public const String CURRENCY_ACTIVATED = "CURRENCY_ACTIVATED";

@@ -30,7 +30,13 @@ Partial Class frmListMarketWatch
 
     Friend Shared gblnIsRDBMS As Boolean
 
-    Friend gblnOfflineMode As Boolean
+    ''' <summary>The market watch database's connection, under the name the window builds its market
+    ''' watch controller on (the connection the login opens, Globals.gconMarketWatch).</summary>
+    Friend ReadOnly Property gblnOfflineMode As Finisar.SQLite.SQLiteConnection
+        Get
+            Return 큕.Globals.gconMarketWatch
+        End Get
+    End Property
 
     Friend goHshIndices As New ArrayList
 

@@ -70,7 +70,13 @@ Partial Class frmMaintainArbritrageMarketWatch
 
     Friend strName_Captial As String = String.Empty
 
-    Friend Const TempMarketWatchCollection As String = "TempMarketWatchCollection"
+    ''' <summary>The market watch database's connection, under the name the window builds its market
+    ''' watch controller on (the connection the login opens, Globals.gconMarketWatch).</summary>
+    Friend ReadOnly Property TempMarketWatchCollection As Finisar.SQLite.SQLiteConnection
+        Get
+            Return 큕.Globals.gconMarketWatch
+        End Get
+    End Property
 
     Friend toCombo As Object
 

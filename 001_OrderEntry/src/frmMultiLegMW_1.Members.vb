@@ -366,7 +366,13 @@ Partial Class frmMultiLegMW_1
 
     Friend gstrDISPLAY As String = String.Empty
 
-    Friend gstrExchangeString As String = String.Empty
+    ''' <summary>The market watch database's connection, under the name the window builds its market
+    ''' watch controller on (the connection the login opens, Globals.gconMarketWatch).</summary>
+    Friend ReadOnly Property gstrExchangeString As Finisar.SQLite.SQLiteConnection
+        Get
+            Return 큕.Globals.gconMarketWatch
+        End Get
+    End Property
 
     Friend gstrFOExchange As String = String.Empty
 

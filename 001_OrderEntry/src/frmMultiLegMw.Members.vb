@@ -424,7 +424,13 @@ Partial Class frmMultiLegMW
 
     Friend gstrInstrumentName As String = String.Empty
 
-    Friend gstrLocalDBPath As String = String.Empty
+    ''' <summary>The market watch database's connection, under the name the window builds its market
+    ''' watch controller on (the connection the login opens, Globals.gconMarketWatch).</summary>
+    Friend ReadOnly Property gstrLocalDBPath As Finisar.SQLite.SQLiteConnection
+        Get
+            Return 큕.Globals.gconMarketWatch
+        End Get
+    End Property
 
     Friend gstrLtpSearchColumn As String = String.Empty
 
@@ -490,6 +496,9 @@ Partial Class frmMultiLegMW
     Friend int_SelectedScripMarketId As Integer
 
     Friend IsArbitrageMarketWatch As Boolean
+
+    ''' <summary>The request field that carries the sort frequency of an arbitrage watch (its edit request).</summary>
+    Friend Const LABEL As String = "LABEL"
 
     Friend LastTime As Object
 

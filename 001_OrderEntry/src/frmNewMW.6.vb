@@ -705,7 +705,7 @@ Partial Public Class frmNewMW
                     If (Not lobjField Is Nothing AndAlso lobjField.ExchangeId = 0) Then
                         lobjMWField = Nothing
                         If Not Me.mobjMWActualFields Is Nothing Then
-                            lobjMWField = Me.mobjMWActualFields.get_MarketWatchField(lintMarketWatchIndex, lobjField.SFId)
+                            lobjMWField = Me.mobjMWActualFields.MarketWatchField(lintMarketWatchIndex, lobjField.SFId)
                             If Not lobjMWField Is Nothing Then
                                 lobjMWField.Selected = True
                                 lobjMWField.Removeable = lobjField.IsRemovable()

@@ -18,9 +18,12 @@ Partial Class BuySellFuturesControl
     Friend Sub AttachControlHandlers(Optional ByVal p1 As Object = Nothing)
     End Sub
 
-    Friend NotInheritable Class BackOfficeId
-        Public Const SetTxtBackOfficeId As String = "SetTxtBackOfficeId"
-    End Class
+    ''' <summary>The designer's back-office id box, under the name the default back-office setting fills it by.</summary>
+    Friend ReadOnly Property BackOfficeId As LoginBackOfficeIdControl.BackOffice
+        Get
+            Return BackOffice
+        End Get
+    End Property
 
     Friend BackOfficeIdControl As Object
 
@@ -751,7 +754,12 @@ Partial Class BuySellFuturesControl
 
     Friend WithEvents txtRemarks As New GUI.cmpTextbox
 
-    Friend WithEvents txtSearchBackOfficeId As New GUI.cmpTextbox
+    ''' <summary>The designer's back-office id box, under the name the order preferences fill and focus it by.</summary>
+    Friend ReadOnly Property txtSearchBackOfficeId As LoginBackOfficeIdControl.BackOffice
+        Get
+            Return BackOffice
+        End Get
+    End Property
 
     Friend ReadOnly Property txtStoploss As GUI.cmpTextbox
         Get

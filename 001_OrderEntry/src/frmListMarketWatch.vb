@@ -172,7 +172,7 @@ Public Class frmListMarketWatch
             For Each objMW In goUserConfig.MarketWatch
                 'Get the market watch based on repository and offline
                 If intCountMarketWatchES < goUserConfig.UserDefinedMW Then
-                    If objMW.Type = MarketWatch.LDBMWType.MMW Then
+                    If objMW.Type = ZALRORO.LocalMarketWatch.MarketWatch.MWType.UserDefined Then
                         cmbMarketWatch.Items.Add(New ComboBoxItem(objMW.Id, objMW.Name))
                         intCountMarketWatchES += 1
                     End If
@@ -653,7 +653,7 @@ Public Class frmListMarketWatch
         If IsNothing(objMwController) = False Then
             If IsNothing(objMwController.MarketWatchCollection) = False Then
                 For Each objMW As ZALRORO.LocalMarketWatch.MarketWatch In objMwController.MarketWatchCollection
-                    If objMW.Type = MarketWatch.LDBMWType.MMW Then
+                    If objMW.Type = ZALRORO.LocalMarketWatch.MarketWatch.MWType.UserDefined Then
                         cmbMarketWatch.Items.Add(New ComboBoxItem(objMW.Id, objMW.Name))
                     End If
                 Next
@@ -1214,7 +1214,7 @@ Public Class frmListMarketWatch
                     Dim objMW As New ZALRORO.LocalMarketWatch.MarketWatch
                     objMW.Id = CInt(objImprtedRec.getField(1, 0))
                     objMW.Name = objImprtedRec.getField(1, 2)
-                    objMW.Type = MarketWatch.LDBMWType.MMW
+                    objMW.Type = ZALRORO.LocalMarketWatch.MarketWatch.MWType.UserDefined
                     goUserConfig.MarketWatch.Add(objMW)
 
                     ' intNewMwId is set only when the returned id is not already in the config.

@@ -3,6 +3,9 @@
 ''' </summary>
 Partial Public Class UserSettings
 
+    ''' <summary>The server database that the user's screen columns are copied from (as modMDI copies them).</summary>
+    Public Shared DatabaseUserScreenColumns As String = "UserScreenFields_Express"
+
     Friend Shared DefaultOrderSettingValue As Object
 
     Friend Shared EndSymbolOfValue As Object

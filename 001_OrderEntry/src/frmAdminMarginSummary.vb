@@ -215,7 +215,7 @@ Partial Public Class frmAdminMarginSummary
     ''' Administrators are excluded. For other users the back office is set and a full reload is
     ''' requested.
     ''' </summary>
-    Public Sub OpenMarginSummary(ByVal pstrBackOfficeID As String)
+    Public Sub OpenMarginSummary(Optional ByVal pstrBackOfficeID As String = Nothing)
         If g_LoginDetails.UserType <> Constants.UserBean.USER_TYPE_ADMINISTRATOR Then
             ctlUSBackOfficeId.SetTxtBackOfficeId = pstrBackOfficeID
             SendDepositRequest(ctlUSBackOfficeId.SubUserBackOfficeId, True)

@@ -3,6 +3,23 @@
 ''' </summary>
 Partial Public Class frmListTrades
 
+    ''' <summary>The list's own filter, its back office choice and their panel, under the names the masters window drives them by.</summary>
+    Friend ReadOnly Property ctlFilter As SearchControl.SearchControl
+        Get
+            Return ctlSearchControl
+        End Get
+    End Property
+    Friend ReadOnly Property ctlBackOffice As SearchControl.SearchControl
+        Get
+            Return ctlSearchControl
+        End Get
+    End Property
+    Friend ReadOnly Property pnl1 As GUI.cmpPanel
+        Get
+            Return pnlSearch
+        End Get
+    End Property
+
     ''' <summary>The key map's column maps of the forms, which GetValue reads.</summary>
     Private Shared ReadOnly Property p_objKeyMapReason As Hashtable
         Get
@@ -143,7 +160,7 @@ Partial Public Class frmListTrades
     ''' A search: a record that came in goes through the local update path; otherwise the server is
     ''' asked for the trades of the current filter (the search names and the values LoadBook set).
     ''' </summary>
-    Private Sub FindTrades(ByVal pblnGetValuesFromControl As Boolean, ByVal pblnSetPrefix As Boolean, ByVal pstrTrdNum As String, ByVal pstrUsId As String, ByVal pstrExch As String, ByVal pstrToken As String, ByVal pstrTrdOrdNum As String, ByVal pobjRecordHelper As RecordSplitter.RecordHelper)
+    Friend Sub FindTrades(ByVal pblnGetValuesFromControl As Boolean, ByVal pblnSetPrefix As Boolean, ByVal pstrTrdNum As String, ByVal pstrUsId As String, ByVal pstrExch As String, ByVal pstrToken As String, ByVal pstrTrdOrdNum As String, ByRef pobjRecordHelper As RecordSplitter.RecordHelper)
         If pobjRecordHelper IsNot Nothing Then
             GetAllData(pblnGetValuesFromControl, pblnSetPrefix, pstrTrdNum, pstrUsId, pstrExch, pstrToken, pstrTrdOrdNum, pobjRecordHelper)
         Else

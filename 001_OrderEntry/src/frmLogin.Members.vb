@@ -46,6 +46,18 @@ Partial Public Class frmLogin
             Return ReConnectSettings
         End Get
     End Property
+    ''' <summary>The password boxes that the change-password window clears when the change fails.</summary>
+    Friend ReadOnly Property txtPwd As cmpTextbox
+        Get
+            Return txtPassword
+        End Get
+    End Property
+    Friend ReadOnly Property txtNewPwd As cmpTextbox
+        Get
+            Return txtNewPassword
+        End Get
+    End Property
+    Friend WithEvents txtConfirmPwd As New cmpTextbox() With {.UseSystemPasswordChar = True}
     ''' <summary>The main window, which owns the login.</summary>
     Private ReadOnly Property MainForm As frmMDI
         Get

@@ -26,4 +26,20 @@ Public Class frmQuoteStrategies
         ClientSize = New Size(420, 260)
     End Sub
 
+    ''' <summary>
+    ''' The main window's refresh of the user group: each record updates the row of its strategy (its
+    ''' first field), or adds one, with the record's fields in the list's columns.
+    ''' </summary>
+    Public Sub AutoRefresh(ByVal pobjRecordHelper As RecordSplitter.RecordHelper)
+        For lintRecord As Integer = 0 To pobjRecordHelper.numberOfRecords() - 1
+            Dim lstrFields() As String = pobjRecordHelper.getRecord(lintRecord)
+            If lstrFields Is Nothing OrElse lstrFields.Length = 0 Then Continue For
+            Dim lobjItem As ListViewItem = lvwStrategies.Items(lstrFields(0))
+            If lobjItem Is Nothing Then lobjItem = lvwStrategies.Items.Add(lstrFields(0), lstrFields(0), -1)
+            For lintColumn As Integer = 1 To Math.Min(lstrFields.Length, lvwStrategies.Columns.Count) - 1
+                If lobjItem.SubItems.Count <= lintColumn Then lobjItem.SubItems.Add(lstrFields(lintColumn)) Else lobjItem.SubItems(lintColumn).Text = lstrFields(lintColumn)
+            Next
+        Next
+    End Sub
+
 End Class

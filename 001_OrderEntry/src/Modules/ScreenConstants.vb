@@ -92,7 +92,10 @@ Namespace Constants
         Public Const REJECT As String = "REJECT"
     End Class
     Partial Friend Class OpacityHandler
-        Public Const SetOpacity As String = "SetOpacity"
+        ''' <summary>Lets the window show through a panel: its back colour keeps the given percentage of opacity.</summary>
+        Public Shared Sub SetOpacity(ByVal pobjControl As System.Windows.Forms.Control, ByVal pdecOpacityPercent As Decimal)
+            pobjControl.BackColor = System.Drawing.Color.FromArgb(CInt(255 * pdecOpacityPercent / 100), pobjControl.BackColor)
+        End Sub
     End Class
     Partial Friend Class OrderReadCols
         Public Const ACTION As String = "ACTION"

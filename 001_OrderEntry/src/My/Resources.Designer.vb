@@ -2302,6 +2302,18 @@ Namespace My.Resources
 
     Friend NotInheritable Class Resource_Limits
 
+        Friend Shared ReadOnly Property msgEmptyLimit() As String
+            Get
+                Return "msgEmptyLimit"
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property msgEmptyMemCode() As String
+            Get
+                Return "msgEmptyMemCode"
+            End Get
+        End Property
+
         Friend Shared ReadOnly Property btnCMGroupLimit() As String
             Get
                 Return "btnCMGroupLimit"

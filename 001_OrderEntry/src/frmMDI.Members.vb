@@ -190,11 +190,11 @@ Partial Public Class frmMDI
             Return gobjUtilityEMS
         End Get
     End Property
-    Private ReadOnly Property FormatControl As Utilities.UtilitiesHelper.UtilityEMS
-        Get
-            Return gobjUtilityEMS
-        End Get
-    End Property
+    ''' <summary>The session's exchange utility; given a window, it first sets the window's font at the given size.</summary>
+    Private Function FormatControl(Optional ByVal pobjControl As Control = Nothing, Optional ByVal pdecFontSize As Decimal = 0) As Utilities.UtilitiesHelper.UtilityEMS
+        If pobjControl IsNot Nothing Then 큕.Globals.ApplyFontSize(pobjControl, pdecFontSize)
+        Return gobjUtilityEMS
+    End Function
     Private ReadOnly Property objGeneralProperties As Utilities.UtilitiesHelper.UtilityEMS
         Get
             Return gobjUtilityEMS
@@ -407,7 +407,12 @@ Partial Public Class frmMDI
     Private gradientsubjectRGB As Integer
     Private gradientfromRGB As Integer
     Private gradienttoRGB As Integer
-    Private pnlHeader As Object
+    ''' <summary>The header at the top of the window: the host of the ribbon menu.</summary>
+    Private ReadOnly Property pnlHeader As System.Windows.Forms.Integration.ElementHost
+        Get
+            Return ElementHost1
+        End Get
+    End Property
     Private subjectRGB As Integer
     Private fromRGB As Integer
     Private toRGB As Integer
@@ -872,21 +877,33 @@ Partial Public Class frmMDI
             Return UserControl11
         End Get
     End Property
-    Private lblBackgroundImage As Object
+    ''' <summary>The text of the window's background (the configured text, or the title bar message).</summary>
+    Private lblBackgroundImage As New Label()
     Private realTextFontStyle As Object
     Private REAL_Text_Font_Style As Object
     Private guiTestTimeSettings As Object
     Private disclosedQtyMinQtyPercent As Object
     Private restPostIpUrl As Object
     Private IP_IsAllow1 As Object
-    Private lblPasswordMessage As Object
-    Private signalStrengthControl As Object
+    ''' <summary>The configured password message.</summary>
+    Private lblPasswordMessage As New Label()
+    ''' <summary>The signal lamp of the connection.</summary>
+    Private ReadOnly Property signalStrengthControl As SignalStrength.SignalStrengthControl
+        Get
+            Return SignalStrengthControl1
+        End Get
+    End Property
     Private mutexForm As Threading.Mutex
     Private ApplicationMutex As Object
     Private startupSetting As Object
     Private ApplicationBitmapImagePath As Object
     Private speechEngine As System.Speech.Synthesis.SpeechSynthesizer
-    Private messageTicker As Object
+    ''' <summary>The message log, which keeps the configured number of lines.</summary>
+    Private ReadOnly Property messageTicker As GUI.MyRichTextBox
+        Get
+            Return txtMsgLog
+        End Get
+    End Property
     Private stsMain As Object
     ''' <summary>The strip the trade ticker runs on and the status bar, of which one is shown.</summary>
     Friend ReadOnly Property sbarTradeTicker As Object

@@ -22,6 +22,9 @@ using System.Windows.Documents;
 
 namespace CommonFrontEnd.ViewModel.Institution
 {
+    // The constants of this part, not 008's StringConstants of the global namespace.
+    using StringConstants = CommonFrontEnd.Common.StringConstants;
+
     public class AllTradersViewModel : BaseViewModel
     {
         #region Public Variables

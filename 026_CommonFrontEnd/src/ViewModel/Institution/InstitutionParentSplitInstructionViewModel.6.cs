@@ -470,15 +470,15 @@ namespace CommonFrontEnd.ViewModel.Institution
 
             {
 
-                ButtonSplitInstructionVisibility = Visibility.Visible;
+                ButtonSplitInstructionVisibility = Visibility.Visible.ToString();
 
-                ButtonParentInstructionVisibility = Visibility.Visible;
+                ButtonParentInstructionVisibility = Visibility.Visible.ToString();
 
-                ButtonSplitInParentInstructionVisibility = Visibility.Visible;
+                ButtonSplitInParentInstructionVisibility = Visibility.Visible.ToString();
 
-                ButtonSFTPInParentInstructionVisibility = Visibility.Visible;
+                ButtonSFTPInParentInstructionVisibility = Visibility.Visible.ToString();
 
-                ButtonCloneVisibility = Visibility.Visible;
+                ButtonCloneVisibility = Visibility.Visible.ToString();
 
             }
 
@@ -486,17 +486,17 @@ namespace CommonFrontEnd.ViewModel.Institution
 
             {
 
-                ButtonSplitInParentInstructionVisibility = Visibility.Hidden;
+                ButtonSplitInParentInstructionVisibility = Visibility.Hidden.ToString();
 
 
 
-                ButtonSplitInstructionVisibility = Visibility.Hidden;
+                ButtonSplitInstructionVisibility = Visibility.Hidden.ToString();
 
-                ButtonParentInstructionVisibility = Visibility.Hidden;
+                ButtonParentInstructionVisibility = Visibility.Hidden.ToString();
 
-                ButtonSFTPInParentInstructionVisibility = Visibility.Hidden;
+                ButtonSFTPInParentInstructionVisibility = Visibility.Hidden.ToString();
 
-                ButtonCloneVisibility = Visibility.Visible;
+                ButtonCloneVisibility = Visibility.Visible.ToString();
 
             }
 
@@ -508,13 +508,13 @@ namespace CommonFrontEnd.ViewModel.Institution
 
             {
 
-                ButtonSplitInParentInstructionVisibility = Visibility.Visible;
+                ButtonSplitInParentInstructionVisibility = Visibility.Visible.ToString();
 
-                ButtonSplitInstructionVisibility = Visibility.Visible;
+                ButtonSplitInstructionVisibility = Visibility.Visible.ToString();
 
-                ButtonSFTPInParentInstructionVisibility = Visibility.Hidden;
+                ButtonSFTPInParentInstructionVisibility = Visibility.Hidden.ToString();
 
-                ButtonCloneVisibility = Visibility.Visible;
+                ButtonCloneVisibility = Visibility.Visible.ToString();
 
 
 
@@ -524,7 +524,7 @@ namespace CommonFrontEnd.ViewModel.Institution
 
             {
 
-                ButtonCloneVisibility = Visibility.Hidden;
+                ButtonCloneVisibility = Visibility.Hidden.ToString();
 
             }
 
@@ -544,15 +544,15 @@ namespace CommonFrontEnd.ViewModel.Institution
 
             {
 
-                DealerNameVisibility = Visibility.Hidden;
+                DealerNameVisibility = Visibility.Hidden.ToString();
 
-                ScripIDVisibility = Visibility.Hidden;
+                ScripIDVisibility = Visibility.Hidden.ToString();
 
-                ParentIDVisibility = Visibility.Hidden;
+                ParentIDVisibility = Visibility.Hidden.ToString();
 
-                BuySellVisibility = Visibility.Hidden;
+                BuySellVisibility = Visibility.Hidden.ToString();
 
-                AccountVisibility = Visibility.Hidden;
+                AccountVisibility = Visibility.Hidden.ToString();
 
 
 
@@ -562,15 +562,15 @@ namespace CommonFrontEnd.ViewModel.Institution
 
             {
 
-                DealerNameVisibility = Visibility.Visible;
+                DealerNameVisibility = Visibility.Visible.ToString();
 
-                ParentIDVisibility = Visibility.Visible;
+                ParentIDVisibility = Visibility.Visible.ToString();
 
-                ScripIDVisibility = Visibility.Visible;
+                ScripIDVisibility = Visibility.Visible.ToString();
 
-                BuySellVisibility = Visibility.Visible;
+                BuySellVisibility = Visibility.Visible.ToString();
 
-                AccountVisibility = Visibility.Visible;
+                AccountVisibility = Visibility.Visible.ToString();
 
             }
 

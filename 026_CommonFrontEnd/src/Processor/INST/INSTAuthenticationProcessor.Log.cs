@@ -1,11 +1,13 @@
 using System;
 using CommonFrontEnd.Common;
+using CommonFrontEnd.Controller;
+using CommonFrontEnd.Model.ETIMessageStructure;
 using Newtonsoft.Json;
 
 namespace CommonFrontEnd.Processor.INST
 {
-    // The processor's flags read without their class name, and its log of the institution
-    // requests sent and replies received.
+    // The processor's flags read without their class name, its personal download requests of
+    // the instructions, and its log of the institution requests sent and replies received.
     public partial class INSTAuthenticationProcessor
     {
         public const string AUD_ACCEPT = "AUD_ACCEPT";
@@ -24,6 +26,20 @@ namespace CommonFrontEnd.Processor.INST
         private static void GeneratetLogMessage(object model, string message, string messageType, string logFileType = nameof(LogFileType.INST))
         {
             GeneratetLogMessage(message + "|" + JsonConvert.SerializeObject(model, LogSettings), messageType, logFileType);
+        }
+
+        /// <summary>Asks the gateway for the parent instructions (personal download).</summary>
+        public static void ProcessInstitutePersonalDownloadParentInstructionRequest(EInstitutePersonalDownloadParentInstructionRequest request)
+        {
+            request.LocalTimeStamp = ConstantValues.defaultValue;
+            SenderController.GetInstance.CheckAvailableMemory<EInstitutePersonalDownloadParentInstructionRequest>(request);
+        }
+
+        /// <summary>Asks the gateway for a split instruction's rows (personal download).</summary>
+        public static void ProcessInstitutePersonalDownloadSplitInstructionRequest(EInstitutePersonalDownloadSplitInstructionRequest request)
+        {
+            request.LocalTimeStamp = ConstantValues.defaultValue;
+            SenderController.GetInstance.CheckAvailableMemory<EInstitutePersonalDownloadSplitInstructionRequest>(request);
         }
 
         /// <summary>Logs an allocation request with the instruction it allocates.</summary>

@@ -50,6 +50,18 @@ namespace CommonFrontEnd.ViewModel.Institution
         }
     }
 
+    /// <summary>The parent instructions' scheme-wise allocations, by scheme key, that the allocation report lists.</summary>
+    internal static class ParentInstructionVM
+    {
+        public static System.Collections.Generic.Dictionary<string, Model.Institution.ParentInstructionModel> SchemeWiseParentMemory = new System.Collections.Generic.Dictionary<string, Model.Institution.ParentInstructionModel>();
+    }
+
+    /// <summary>The split instructions' scheme-wise allocations, by scheme key, that the allocation report lists.</summary>
+    internal static class SplitInstructionVM
+    {
+        public static System.Collections.Generic.Dictionary<string, Model.Institution.MainInstructionModel> SchemeWiseSplitMemory = new System.Collections.Generic.Dictionary<string, Model.Institution.MainInstructionModel>();
+    }
+
     internal static class MySingleTon
     {
         public static string SplitAUD { get => SplitInstrcutionModelDeclaration.SplitAUD; set => SplitInstrcutionModelDeclaration.SplitAUD = value; }

@@ -299,7 +299,6 @@ Partial Public Class frmMDI
     Private GetOrderEntryUserControl As Object
     Private MarketData As Object
     Private CurrentMarketWatch As Object
-    Private ClientMastersController As Object
     Private UCMarketWatch As Object
     Private ToolStripComboBox2 As Object
     Private UIValues As Object
@@ -395,7 +394,12 @@ Partial Public Class frmMDI
     Private g_insScripBoard As Object
     Private g_insScripContainerBoard As Object
     Private g_objMessageCache As Object
-    Private g_frmFastOrderEntryPanel As Object
+    ''' <summary>The fast order entry panel, under the name the edit from the order book uses.</summary>
+    Private ReadOnly Property g_frmFastOrderEntryPanel As frmFastOrderEntryPanel
+        Get
+            Return frmFOFE
+        End Get
+    End Property
     Private VNC As Object
     Private FC As Object
     Private SoftwareSoftxOxygen As Object
@@ -468,6 +472,9 @@ Partial Public Class frmMDI
     End Property
     Private frmOBRMS As frmUserMarginDetail
     Private gblnEnableOB_AlertModule As Boolean
+    ''' <summary>The index box update and the forced log-out, run on the window's thread from the feed's.</summary>
+    Private Delegate Sub UpdateIndexControlDeletgate(ByVal pobjIndice As Utilities.UtilitiesHelper.Indices)
+    Private Delegate Sub LogOffDelegate(ByVal pintMode As Integer, ByVal pstrMessage As String, ByVal pblnAsk As Boolean)
     ''' <summary>The script host and message pump of ProcessMessageQueue, which it reaches through the class.</summary>
     Private Shared ScriptHost As Object
     Private Shared ScriptHostMode As Object
@@ -653,7 +660,7 @@ Partial Public Class frmMDI
     Private objfrmRepoOrderEntry As frmRepoOrderEntry
     Private objfrmOFSOrderEntry As frmOFS
     Private objDataSetARR As Object
-    Private frmMultiLegOrderEntry As Object
+    Private frmMultiLegOrderEntry As frmMultilegOrderEntryPanel
     Private gblnFastOrderEntry As Boolean
     Private frmFOFE As frmFastOrderEntryPanel
     Private objfrmCashFloatingOrder As frmFloatingOrder
@@ -673,7 +680,8 @@ Partial Public Class frmMDI
     End Property
     Private g_gstrACCOUNTNO As Object
     Private g_frmINDXINFO As Object
-    Private DOT As Object
+    Private Const DOT As String = "."
+    Private Const SPACE As String = " "
     Private g_strOpenIndices_IndexFont As Object
     Private ReadOnly Property g_ObjUtility As Utilities.UtilitiesHelper.UtilityScript
         Get
@@ -688,11 +696,17 @@ Partial Public Class frmMDI
     Private g_strOpenIndices As Object
     Private GetMenuIndex As Object
     Private ProcessIndexNameAndValue As Object
-    Private g_X_ACCOUNT_NO As Object
-    Private g_alstIndices As Object
-    Private ReadOnly Property g_MDIFORM_REF As frmMDI
+    ''' <summary>The program's name, the title of its messages and the key map's application.</summary>
+    Private ReadOnly Property g_X_ACCOUNT_NO As String
         Get
-            Return Me
+            Return strApplicationName
+        End Get
+    End Property
+    Private g_alstIndices As Object
+    ''' <summary>The key map of the session, which the key map forms edit.</summary>
+    Private ReadOnly Property g_MDIFORM_REF As KeyMaps.KeyMapController
+        Get
+            Return gobjKeyMapController
         End Get
     End Property
     Private mblnISDPTransferFormOpenInSeparateForm As Boolean
@@ -701,8 +715,29 @@ Partial Public Class frmMDI
     Private IsOwnOrdersFiltered As Boolean
     Private IsKeyMappingSuspended As Boolean
     Private MdiWindowListStrip As Object
-    Private LocalDatabaseUser As Object
-    Private LocalDatabaseOption As Object
+    ''' <summary>
+    ''' What the window that copies the server's market watches into the local database is given:
+    ''' the number of the user's market watches (which it updates), their most, and the request
+    ''' object.
+    ''' </summary>
+    Private Property LocalDatabase As Integer
+        Get
+            Return 큕.Globals.gintMarketWatchCount
+        End Get
+        Set(ByVal value As Integer)
+            큕.Globals.gintMarketWatchCount = value
+        End Set
+    End Property
+    Private ReadOnly Property LocalDatabaseUser As Integer
+        Get
+            Return 큕.Globals.gintMaxMarketWatch
+        End Get
+    End Property
+    Private ReadOnly Property LocalDatabaseOption As DataForStocks.GetDataForStocks
+        Get
+            Return gobjGetDataForStocks
+        End Get
+    End Property
     Private tsmMinimizeTicker As Object
     Private tsmMaximizeTicker As Object
     Private tsmlMaximizeTicker As Object
@@ -757,17 +792,22 @@ Partial Public Class frmMDI
     End Property
     Private blnUseHybridModeZALRORO As Boolean
     Private objZALRORODatabaseSqlLite As Object
-    Private objUserDatabase As Object
+    Private objUserDatabase As SqlClient.SqlConnection
     Private objTradeOutBoxDatabase As Object
     Private objZALROROSummaryMain As Object
     Private gblnZALROROMessageBoard As Boolean
     Private strExceptionZALRORODownload As String
-    Private objUserDatabaseSqlLite As Object
-    Private objTradeOutBoxDatabaseSqlLite As Object
-    Private objTradeDatabaseSqlLite As Object
-    Private objTradeDatabase As Object
-    Private objOutBoxDatabase As Object
-    Private mstrpbPrint As String
+    Private objUserDatabaseSqlLite As SqlClient.SqlConnection
+    Private objTradeOutBoxDatabaseSqlLite As SqlClient.SqlConnection
+    Private objTradeDatabaseSqlLite As SqlClient.SqlConnection
+    Private objTradeDatabase As SqlClient.SqlConnection
+    Private objOutBoxDatabase As SqlClient.SqlConnection
+    ''' <summary>The status strip's progress bar, shown while the windows are built after the login.</summary>
+    Private ReadOnly Property mstrpbPrint As ToolStripProgressBar
+        Get
+            Return prgLoadMessages
+        End Get
+    End Property
     Private mlistOrderWindowLayout As List(Of GUI.cmpForm)
     Private strUrlIndentifier As String
     Private strExceptionListOrder As String
@@ -783,9 +823,10 @@ Partial Public Class frmMDI
     Private UpdateInProgress As Object
     Private pnlstatusbar As Object
     Private pbrProgressBar As Object
-    Private ReadOnly Property objUserPreference As Utilities.UtilitiesHelper.UtilityConnParameters
+    ''' <summary>The session's request object, which the report centre asks its reports through.</summary>
+    Private ReadOnly Property objUserPreference As DataForStocks.GetDataForStocks
         Get
-            Return gobjUtilityConnParameters
+            Return gobjGetDataForStocks
         End Get
     End Property
     Private ReadOnly Property objUserInformation As Utilities.UtilitiesHelper.UtilityLoginDetails
@@ -844,7 +885,6 @@ Partial Public Class frmMDI
     Private ApplicationMutex As Object
     Private startupSetting As Object
     Private ApplicationBitmapImagePath As Object
-    Private frmDownloadClientMaster As Object
     Private speechEngine As System.Speech.Synthesis.SpeechSynthesizer
     Private messageTicker As Object
     Private stsMain As Object
@@ -859,6 +899,13 @@ Partial Public Class frmMDI
             Return statusStrip1
         End Get
     End Property
+    ''' <summary>The same two strips under the names module 퀭 (the second copy of modMDI's routines) reads them by.</summary>
+    Friend Function 퀛() As Object
+        Return sbarTradeTicker
+    End Function
+    Friend Function 퀎() As StatusStrip
+        Return sbarStatus
+    End Function
     Private exchangeReportNameTextWidth As Object
     Private exchangeReportNameTextHeight As Object
     Private isMainFormLoaded As Object

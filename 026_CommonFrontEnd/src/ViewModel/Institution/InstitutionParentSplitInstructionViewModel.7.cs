@@ -143,7 +143,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                         str_scripType = string.Empty;
 
                         // Null entries in the selection are skipped. They are still handed on to
-                        // LoadNewSplitDataToTable.
+                        // AddIntoQuickSplitGrid.
                         if (instructionModel != null)
                         {
                             // The helper decides and reports on its own. This method only stops.
@@ -198,7 +198,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                     }
 
                     // This is reached only when no selected parent failed a check.
-                    ParentQuickSplitVM.GetInstance.LoadNewSplitDataToTable(SelectedParentInstructionList);
+                    ParentQuickSplitVM.GetInstance.AddIntoQuickSplitGrid(SelectedParentInstructionList);
 
 
                 }

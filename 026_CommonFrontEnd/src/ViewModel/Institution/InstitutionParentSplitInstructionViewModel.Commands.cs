@@ -26,6 +26,9 @@ namespace CommonFrontEnd.ViewModel.Institution
         private void ExportExcelParent_Click(object obj) => OnExportAllClick();
         private void AllocationReportForParentBatch_Click(object obj) => FourPMCreateAllocationReportForParentBatch(false);
 
+        /// <summary>The quick split window, while it is open.</summary>
+        public static ParentQuickSplit parentQuickSplitWindow => Application.Current?.Windows.OfType<ParentQuickSplit>().FirstOrDefault();
+
         /// <summary>Hides the screen when it is open; the constructor calls it with no argument.</summary>
         private void CloseWindowOnEscCommand_Click(object obj = null)
         {

@@ -62,6 +62,16 @@ namespace CommonFrontEnd.ViewModel.Institution
         public static System.Collections.Generic.Dictionary<string, Model.Institution.MainInstructionModel> SchemeWiseSplitMemory = new System.Collections.Generic.Dictionary<string, Model.Institution.MainInstructionModel>();
     }
 
+    /// <summary>The quick split window's view model, as the split screen and the processor name it.</summary>
+    internal class QuickSplitParentInstVM : ParentQuickSplitVM
+    {
+        public static ParentQuickSplitVM _instance => _GetInstance;
+    }
+
+    internal class ParentQuickSplitViewModel : ParentQuickSplitVM
+    {
+    }
+
     internal static class MySingleTon
     {
         public static string SplitAUD { get => SplitInstrcutionModelDeclaration.SplitAUD; set => SplitInstrcutionModelDeclaration.SplitAUD = value; }

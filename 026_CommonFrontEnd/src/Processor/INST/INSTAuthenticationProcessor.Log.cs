@@ -42,6 +42,18 @@ namespace CommonFrontEnd.Processor.INST
             SenderController.GetInstance.CheckAvailableMemory<EInstitutePersonalDownloadSplitInstructionRequest>(request);
         }
 
+        /// <summary>Shows the outcome of a dealer, trader or upload request to the user.</summary>
+        private static void PopUpWindow(string message, string title, bool isInformation)
+        {
+            System.Windows.MessageBox.Show(message, title, System.Windows.MessageBoxButton.OK, isInformation ? System.Windows.MessageBoxImage.Information : System.Windows.MessageBoxImage.Warning);
+        }
+
+        /// <summary>The same, with the message's category (MessageConstants.Information).</summary>
+        private static void PopUpWindow(string message, string title, string category)
+        {
+            PopUpWindow(message, title, category == MessageConstants.Information);
+        }
+
         /// <summary>Logs an allocation request with the instruction it allocates.</summary>
         private static void GenerateAllocationLogMessage(object model, string messageType, string message)
         {

@@ -11,10 +11,6 @@ namespace CommonFrontEnd.ViewModel.Institution
         public static string SplitAUD { get => SplitInstrcutionModelDeclaration.SplitAUD; set => SplitInstrcutionModelDeclaration.SplitAUD = value; }
     }
 
-    public class INSTSharedMemory : SharedMemories.SIngletonClass
-    {
-    }
-
     internal static class NeoCache
     {
         public static MarketWatch.Shared.SessionData state => MarketWatch.Shared.SessionData.GETInstance;

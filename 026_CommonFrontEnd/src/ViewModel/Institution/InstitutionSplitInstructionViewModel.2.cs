@@ -1,3 +1,4 @@
+using ScripDetails = BroadcastReceiver.ScripDetails;
 using CommonFrontEnd.Common;
 using static CommonFrontEnd.Common.Enumerations;
 using static CommonFrontEnd.Common.Enumerations.Order;

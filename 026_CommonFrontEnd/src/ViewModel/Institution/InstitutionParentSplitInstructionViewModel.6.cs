@@ -1304,7 +1304,7 @@ namespace CommonFrontEnd.ViewModel.Institution
 
                             {
 
-                                BrokerEmpanelmentModel brokerEmpanelmentModel = MainWindowVM.GetInstance.BrokerEmpanelmentMemory.Values.Where(p => p.MemberID == mainInstructionModel.MemberID).FirstOrDefault();
+                                BrokerEmpanelmentModel brokerEmpanelmentModel = MainWindowVM.GetInstance.BrokerEmpanelmentMemory.Values.Where(p => p.BrokerId == mainInstructionModel.MemberID).FirstOrDefault();
 
                                 if (brokerEmpanelmentModel != null)
 

@@ -65,7 +65,7 @@ namespace CommonFrontEnd.ViewModel.Institution
 
             if (selectedMemberID != -1 && MainWindowVM.GetInstance.BrokerEmpanelmentMemory != null)
             {
-                BrokerEmpanelmentModel BrokerEmpanelment = MainWindowVM.GetInstance.BrokerEmpanelmentMemory.Values.Where(x => x.MemberID == selectedMemberID).FirstOrDefault();
+                BrokerEmpanelmentModel BrokerEmpanelment = MainWindowVM.GetInstance.BrokerEmpanelmentMemory.Values.Where(x => x.BrokerId == selectedMemberID).FirstOrDefault();
                 if (BrokerEmpanelment != null)
                 {
                     // A broker is rejected only when its empanelment record exists and shows zero
@@ -111,7 +111,7 @@ namespace CommonFrontEnd.ViewModel.Institution
 
             if (selectedMemberID != -1 && MainWindowVM.GetInstance.BrokerEmpanelmentMemory != null)
             {
-                BrokerEmpanelmentModel BrokerEmpanelment = MainWindowVM.GetInstance.BrokerEmpanelmentMemory.Values.Where(x => x.MemberID == selectedMemberID).FirstOrDefault();
+                BrokerEmpanelmentModel BrokerEmpanelment = MainWindowVM.GetInstance.BrokerEmpanelmentMemory.Values.Where(x => x.BrokerId == selectedMemberID).FirstOrDefault();
                 if (BrokerEmpanelment != null)
                 {
                     if (BrokerEmpanelment.LoginStatusCount == 0)

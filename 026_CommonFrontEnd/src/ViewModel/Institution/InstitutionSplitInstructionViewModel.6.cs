@@ -100,9 +100,9 @@ namespace CommonFrontEnd.ViewModel.Institution
             {
                 // The member's empanelment entry is looked up by MemberTraderId. A member with no
                 // entry, or a null memory, passes without a status check.
-                if (MainWindowVM.GetInstance.BrokerEmpanelmentMemory != null && MainWindowVM.GetInstance.BrokerEmpanelmentMemory.Values.Where(a => a.MemberTraderId == Split1.MemberID).FirstOrDefault() != null)
+                if (MainWindowVM.GetInstance.BrokerEmpanelmentMemory != null && MainWindowVM.GetInstance.BrokerEmpanelmentMemory.Values.Where(a => a.BrokerId == Split1.MemberID).FirstOrDefault() != null)
                 {
-                    var partDetail = MainWindowVM.GetInstance.BrokerEmpanelmentMemory.Values.Where(a => a.MemberTraderId == Split1.MemberID).FirstOrDefault();
+                    var partDetail = MainWindowVM.GetInstance.BrokerEmpanelmentMemory.Values.Where(a => a.BrokerId == Split1.MemberID).FirstOrDefault();
                     // Any status other than Active blocks the request. The user is shown a message
                     // and nothing is built.
                     if (partDetail != null && partDetail.EmpaneledBrokerStatus != (short)EmpaneledBrokerStatus.Active)

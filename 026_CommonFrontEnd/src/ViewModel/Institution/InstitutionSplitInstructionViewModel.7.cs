@@ -85,7 +85,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                     BrokerEmpanelmentModel brokerSus = null;
                     if (MainWindowVM.GetInstance.BrokerEmpanelmentMemory != null)
                     {
-                        brokerSus = MainWindowVM.GetInstance.BrokerEmpanelmentMemory.Values.Where(x => x.EmpaneledBrokerID == SelectedMemberTrader.UserMemberId).FirstOrDefault();
+                        brokerSus = MainWindowVM.GetInstance.BrokerEmpanelmentMemory.Values.Where(x => x.BrokerId == SelectedMemberTrader.UserMemberId).FirstOrDefault();
                         if (brokerSus != null)
                         {
                             // Splits go only to brokers whose empanelment status is 1. A broker

@@ -3,6 +3,7 @@ using System.Windows;
 using System.Windows.Input;
 using CommonFrontEnd.Common;
 using CommonFrontEnd.ViewModel;
+using AllocationViewModel = 슥.AllocationViewModel;
 
 namespace CommonFrontEnd.View.Institution
 {

@@ -87,12 +87,4 @@ namespace CommonFrontEnd.Processor.BOW
             public const string BOW = "BOW";
         }
     }
-
-    /// <summary>
-    /// Constants of BowProcessor.
-    /// </summary>
-    public static class TaskType
-    {
-        public const string NSEEqtServer = "NSEEqtServer";
-    }
 }

@@ -5,7 +5,8 @@ namespace CommonFrontEnd.Processor.Trade
     /// </summary>
     public static class RejectReason
     {
-        public const string Online_Trade = "Online_Trade";
+        // The state under which BaseTradeProcessor.ProcessRawResponse processes an online trade.
+        public const string Online_Trade = "ControllerOnline";
         public const string LimitsConsumed = "Limits consumed";
     }
 }

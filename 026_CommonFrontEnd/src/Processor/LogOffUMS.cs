@@ -1,5 +1,7 @@
 namespace CommonFrontEnd.Processor
 {
+    // The processors' log writer read under another name.
+    using NewLogWriter = CommonFrontEnd.Common.Logging;
     using CommonFrontEnd.Common;
     using CommonFrontEnd.Controller;
     using CommonFrontEnd.Model.ETIMessageStructure;

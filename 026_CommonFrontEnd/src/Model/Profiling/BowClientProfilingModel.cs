@@ -5,7 +5,7 @@ namespace CommonFrontEnd.Model.Profiling
     /// </summary>
     public class BowClientProfilingModel : CommonFrontEnd.ViewModel.BaseViewModel
     {
-        public string USID { get; set; }
+        public long USID { get; set; }
 
         public string FirstName { get; set; }
 

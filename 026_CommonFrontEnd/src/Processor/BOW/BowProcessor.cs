@@ -39,6 +39,8 @@ namespace CommonFrontEnd.Processor.BOW
 {
     // The login session (MarketWatch.Shared.SessionData) read under another name.
     using AppInfo = MarketWatch.Shared.SessionData;
+    // The back-office change password window's reply, read under another name.
+    using StaticData = CommonFrontEnd.ViewModel.Login.SwitchpasswordViewModel;
     public class BowProcessor
     {
         //Global Variable for BOW Socket logon and send message Request
@@ -284,6 +286,8 @@ namespace CommonFrontEnd.Processor.BOW
         /// </summary>
         public void ProcessBowLogOnResponse(BowLogonReply eLogonBowResponse)
         {
+            // The reply text arrives as a zero-padded byte buffer.
+            string replyMsg = System.Text.Encoding.ASCII.GetString(eLogonBowResponse.ReplyMsg).TrimEnd((char)0);
             LoginScreen loginScreen = Application.Current.Windows.OfType<LoginScreen>().FirstOrDefault();
             if (loginScreen != null)
             {
@@ -392,7 +396,7 @@ namespace CommonFrontEnd.Processor.BOW
                 // back-office password field is disabled.
                 if (eLogonBowResponse.ReplyCodeHttp == 5 || eLogonBowResponse.ReplyCodeHttp == 25)
                 {
-                    MessageBox.Show(eLogonBowResponse.ReplyMsg + MessageTag.Order_Accepted_MsgTag.Pleasetryagain, MessageTag.Order_Accepted_MsgTag.Onlinetrading, MessageBoxButton.OK, MessageBoxImage.Warning);
+                    MessageBox.Show(replyMsg + MessageTag.Order_Accepted_MsgTag.Pleasetryagain, MessageTag.Order_Accepted_MsgTag.Onlinetrading, MessageBoxButton.OK, MessageBoxImage.Warning);
                     AppInfo.GETInstance.IsLoggedIN = true;
                     LoginScreenVM.GETInstanceLogin.BowPasswordEnable = false;
                 }
@@ -406,15 +410,15 @@ namespace CommonFrontEnd.Processor.BOW
                     LoginScreenVM.GETInstanceLogin.BowPasswordEnable = false;
                     // 407 replies are told apart by the exact reply text. A network error also
                     // opens the proxy settings, while any other text shows nothing further.
-                    if (eLogonBowResponse.ReplyMsg == MessageTag.ClntSrvRej_LogMessageTag.NetworkError)
+                    if (replyMsg == MessageTag.ClntSrvRej_LogMessageTag.NetworkError)
                     {
-                        MessageBox.Show(eLogonBowResponse.ReplyMsg + MessageTag.Order_Accepted_MsgTag.Pleasetryagain,
+                        MessageBox.Show(replyMsg + MessageTag.Order_Accepted_MsgTag.Pleasetryagain,
                             MessageTag.ClntSrvRej_LogMessageTag.ProxyFailure, MessageBoxButton.OK, MessageBoxImage.Stop);
                         CommonFrontEnd.ViewModel.MainWindowVM.GetInstance.MenuProxysettingClick(null);
                     }
-                    else if (eLogonBowResponse.ReplyMsg == MessageTag.ClntSrvRej_LogMessageTag.BroadcastError)
+                    else if (replyMsg == MessageTag.ClntSrvRej_LogMessageTag.BroadcastError)
                     {
-                        MessageBox.Show(eLogonBowResponse.ReplyMsg, MessageTag.ClntSrvRej_LogMessageTag.ProxyFailure, MessageBoxButton.OK, MessageBoxImage.Stop);
+                        MessageBox.Show(replyMsg, MessageTag.ClntSrvRej_LogMessageTag.ProxyFailure, MessageBoxButton.OK, MessageBoxImage.Stop);
                         AppInfo.GETInstance.IsBOWLoggedIN = false;
                     }
                 }
@@ -426,11 +430,11 @@ namespace CommonFrontEnd.Processor.BOW
                     // the user back to the login screen.
                     if (AppInfo.GETInstance.IsZalvitroTerminal || AppInfo.GETInstance.IsInstTerminal)
                     {
-                        res1 = MessageBox.Show(eLogonBowResponse.ReplyMsg + MessageTag.ClntSrvRej_LogMessageTag.ContinueTrade, MessageTag.ClntSrvRej_LogMessageTag.ProxyFailure, MessageBoxButton.YesNo, MessageBoxImage.Stop, MessageBoxResult.No);
+                        res1 = MessageBox.Show(replyMsg + MessageTag.ClntSrvRej_LogMessageTag.ContinueTrade, MessageTag.ClntSrvRej_LogMessageTag.ProxyFailure, MessageBoxButton.YesNo, MessageBoxImage.Stop, MessageBoxResult.No);
                     }
                     else
                     {
-                        MessageBox.Show(eLogonBowResponse.ReplyMsg, MessageTag.Alert_messages.Login_failure, MessageBoxButton.OK, MessageBoxImage.Information);
+                        MessageBox.Show(replyMsg, MessageTag.Alert_messages.Login_failure, MessageBoxButton.OK, MessageBoxImage.Information);
                         res1 = MessageBoxResult.No;
                     }
                     if (res1 == MessageBoxResult.Yes)
@@ -676,7 +680,7 @@ namespace CommonFrontEnd.Processor.BOW
                 }
                 else
                 {
-                    StaticData.ReplyTextBox = objCHGpassword.ErrorMsg;
+                    StaticData.ReplyTextBox = System.Text.Encoding.ASCII.GetString(objCHGpassword.ErrorMsg).TrimEnd((char)0);
                 }
             }
 
@@ -777,7 +781,7 @@ namespace CommonFrontEnd.Processor.BOW
 
         //BOW FO Related Messages
 
-        public static void SendOrderRequest(BOWOrderRequest oBOWOrderRequest, int ReqMsgType, int RespMsgType)
+        public static void SendOrderRequest(object oBOWOrderRequest, int ReqMsgType, int RespMsgType)
         {
             // A null request is ignored and does not set the in-progress flag.
             if (oBOWOrderRequest != null)

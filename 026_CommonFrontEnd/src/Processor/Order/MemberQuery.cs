@@ -889,7 +889,7 @@ namespace CommonFrontEnd.Processor.Order
                 objScripDetailsNew.LowRate_l = objScripDetails.lowRateL;
                 objScripDetailsNew.NoOfTrades_l = objScripDetails.NoOfTrades;
                 objScripDetailsNew.TradedVolume_l = (long)objScripDetails.TrdVolume;
-                objScripDetailsNew.TradedValue_l = objScripDetails.TrdValue;
+                objScripDetailsNew.TradedValue_l = (long)objScripDetails.TrdValue;
                 objScripDetailsNew.LastTradeQty_l = (long)objScripDetails.lastTradeQtyL;
                 objScripDetailsNew.LastTradeRate_l = objScripDetails.lastTradeRateL;
                 objScripDetailsNew.CloseRate_l = objScripDetails.closeRateL;

@@ -96,6 +96,15 @@ namespace CommonFrontEnd.Processor.Trade
         }
 
         /// <summary>
+        /// The download processors name the reply by its message type: the online reply is
+        /// processed as an online trade, the others as downloaded ones.
+        /// </summary>
+        public TradeUMS ProcessRawResponse(EBaseTradeReply oEBaseTradeReply, int messageType)
+        {
+            return ProcessRawResponse(oEBaseTradeReply, messageType == MessageTypes.ADMIN_ONLINE_TRADE_REPLY ? ControllerType.ControllerOnline.ToString() : ControllerType.Controller.ToString());
+        }
+
+        /// <summary>
         /// Builds a TradeUMS for every group in the reply, but returns only the last one built.
         /// Per-trade side effects (odd-lot memory, logging, tag memories) happen for every group.
         /// Returns null when the role and state match no branch, or when the reply is of another

@@ -23,7 +23,7 @@ namespace CommonFrontEnd.View.Auction
         {
             InitializeComponent();
             DataContext = AuctionPendingVM.GetInstance;
-            ListView.GotFocus += Grid_GotFocus;
+            dgData.GotFocus += Grid_GotFocus;
             Owner = Application.Current.MainWindow;
             this.SourceInitialized += OnSourceInitialized;         
         }

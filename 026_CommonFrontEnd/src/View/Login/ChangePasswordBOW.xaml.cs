@@ -2,6 +2,7 @@ using System.ComponentModel;
 using CommonFrontEnd.Common;
 using CommonFrontEnd.Processor.INST;
 using CommonFrontEnd.ViewModel;
+using CommonFrontEnd.ViewModel.Login;
 using System.Windows;
 using System.Windows.Input;
 

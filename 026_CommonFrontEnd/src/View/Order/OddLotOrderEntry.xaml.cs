@@ -22,7 +22,7 @@ namespace CommonFrontEnd.View.Order
         {
             InitializeComponent();
 
-            DataContext = OddLotOrderEntryViewModel.GetInstance;
+            DataContext = CommonFrontEnd.ViewModel.Order.OddLotOrderEntryVM.GetInstance;
 
             this.Owner = Application.Current.MainWindow;
             this.SourceInitialized += (x, y) =>
@@ -35,9 +35,9 @@ namespace CommonFrontEnd.View.Order
         #region On Closing
         protected override void OnClosing(CancelEventArgs e)
         {
-            OddLotOrderEntryViewModel.GetInstance.ErrorMsg = string.Empty;
+            CommonFrontEnd.ViewModel.Order.OddLotOrderEntryVM.GetInstance.ErrorMsg = string.Empty;
             // Clears entered order details before hiding, so a reopened window starts empty.
-            OddLotOrderEntryViewModel.GetInstance.ResetOrderingInfo(true);
+            CommonFrontEnd.ViewModel.Order.OddLotOrderEntryVM.GetInstance.ResetOrderingInfo(true);
 
             base.OnClosing(e);
             // Cancelling turns close into hide, keeping the instance alive for reuse.

@@ -22,7 +22,7 @@ namespace CommonFrontEnd.View.Order
         {
             InitializeComponent();
 
-            DataContext = OrderSliceTimeBasedExecutionViewModel.GetInstance;
+            DataContext = OrderSliceTimeBasedExecutionVM.GetInstance;
 
             this.Owner = Application.Current.MainWindow;
             this.SourceInitialized += (x, y) =>

@@ -13,7 +13,7 @@ namespace CommonFrontEnd.View.Trade
         public BowTradeLimit()
         {
             InitializeComponent();
-            this.DataContext = new BowTradeLimitVM();
+            this.DataContext = new MarketWatch.ViewModel.BowTradeLimitViewModel();
 
             // Owned by the main window so it stays above it and is minimised with it.
             this.Owner = Application.Current.MainWindow;

@@ -1,0 +1,9 @@
+namespace CommonFrontEnd.ViewModel.Login
+{
+    /// <summary>
+    /// The view model of the trader password reset window.
+    /// </summary>
+    public class TraderPasswordResetVM : BaseViewModel
+    {
+    }
+}

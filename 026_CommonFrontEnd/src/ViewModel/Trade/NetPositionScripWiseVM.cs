@@ -1,0 +1,9 @@
+namespace CommonFrontEnd.ViewModel.Trade
+{
+    /// <summary>
+    /// The scrip-wise net position window.
+    /// </summary>
+    public partial class NetPositionScripWiseVM : BaseViewModel
+    {
+    }
+}

@@ -224,7 +224,7 @@ namespace CommonFrontEnd.ViewModel.Auction
             }
             // New auction trade confirmations from the exchange are appended to the grid as they
             // arrive.
-            ExchangeResponseHandler.AuctionConfirm += OnAuctionConfirm;
+            Processor.Auction.AuctionConnectionProcessor.AuctionUMSTradeMessage += OnAuctionConfirm;
 
             // Trades received before this view model existed are copied from shared memory, so the
             // grid opens with them.

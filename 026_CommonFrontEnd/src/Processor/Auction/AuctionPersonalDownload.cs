@@ -18,6 +18,8 @@ namespace CommonFrontEnd.Processor.Auction
 {
     // The login session (MarketWatch.Shared.SessionData) read under another name.
     using AboutUs = MarketWatch.Shared.SessionData;
+    // The personal download's totals over all segments, read under another name.
+    using IdexGlobal = CommonFrontEnd.Global.GlobalDataSource;
     /// <summary>
     /// Handles the exchange's auction scrip download reply and builds auction request messages for
     /// the auction connection.

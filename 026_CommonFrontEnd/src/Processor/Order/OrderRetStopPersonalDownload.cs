@@ -21,6 +21,8 @@ namespace CommonFrontEnd.Processor.Order
 {
     // The login session (MarketWatch.Shared.SessionData) read under another name.
     using GLOBALMemoryCache = MarketWatch.Shared.SessionData;
+    // The personal download's totals over all segments, read under another name.
+    using MCXRegionSettings = CommonFrontEnd.Global.GlobalDataSource;
     using Limit = CommonFrontEnd.SharedMemories.Limit;
    /// <summary>
    /// Handles return stop-loss downloads directly and stop-loss downloads on behalf of

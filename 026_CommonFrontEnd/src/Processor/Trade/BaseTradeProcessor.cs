@@ -15,6 +15,7 @@ namespace CommonFrontEnd.Processor.Trade
 {
     // The login session (MarketWatch.Shared.SessionData) read under another name.
     using GlobalDataManager = MarketWatch.Shared.SessionData;
+    using GlobalDataSource = CommonFrontEnd.Global.GlobalDataSource;
     /// <summary>
     /// Shared conversion from exchange trade replies to TradeUMS records for the trader and admin
     /// screens, for both download (Controller) and online (ControllerOnline) states.

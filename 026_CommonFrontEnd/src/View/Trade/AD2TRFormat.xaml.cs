@@ -12,7 +12,7 @@ namespace CommonFrontEnd.View.Trade
         public AD2TRFormat()
         {
             InitializeComponent();
-            this.DataContext = new AD2TRFormatVM();
+            this.DataContext = new CommonFrontEnd.ViewModel.PersonalDownload.PersonalSettingVM();
         }
 
         /// <summary>

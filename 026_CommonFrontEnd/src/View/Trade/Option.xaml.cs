@@ -10,7 +10,7 @@ namespace CommonFrontEnd.View.Trade
         public Option()
         {
             this.InitializeComponent();
-            this.DataContext = new CommonFrontEnd.ViewModel.Trade.OptionVM();
+            this.DataContext = new CommonFrontEnd.ViewModel.Trade.PersonalDownloadSettingVM();
         }
 
         protected override void OnClosing(CancelEventArgs e)

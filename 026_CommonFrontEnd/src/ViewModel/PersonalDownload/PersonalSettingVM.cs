@@ -8,6 +8,8 @@ using CommonFrontEnd.View.Trade;
 
 namespace CommonFrontEnd.ViewModel.PersonalDownload
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using LoginDetails = MarketWatch.Shared.SessionData;
     class PersonalSettingVM : BaseViewModel
     {
         /// <summary>

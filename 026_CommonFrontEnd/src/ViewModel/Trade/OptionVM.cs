@@ -1,9 +1,0 @@
-namespace CommonFrontEnd.ViewModel.Trade
-{
-    /// <summary>
-    /// The trade options window.
-    /// </summary>
-    public partial class OptionVM : BaseViewModel
-    {
-    }
-}

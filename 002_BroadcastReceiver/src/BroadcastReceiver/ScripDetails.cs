@@ -41,7 +41,7 @@ namespace BroadcastReceiver
 
         public double ChangeValue;
         public string ChangePercentage;
-        public long OI;
+        public string OI;
         public long OIValue;
         public int UnderlyingLTP;
         public int futureLTP;

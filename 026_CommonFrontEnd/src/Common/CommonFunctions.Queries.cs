@@ -81,7 +81,7 @@ namespace CommonFrontEnd.Common
 
         public static string ConvertPricefrom_Paisa(double price, int decimals) { return PaiseToRuppeConvertor(price, decimals); }
 
-        public static long GetOI(long scripCode, string exchange, object segment) { return Broadcast(scripCode)?.OI ?? 0; }
+        public static long GetOI(long scripCode, string exchange, object segment) { long oi; return long.TryParse(Broadcast(scripCode)?.OI, out oi) ? oi : 0; }
 
         public static long GetOIValue(long scripCode, string exchange, object segment) { return Broadcast(scripCode)?.OIValue ?? 0; }
 
@@ -89,8 +89,9 @@ namespace CommonFrontEnd.Common
         public static long GetOIChange(long scripCode, string exchange, object segment)
         {
             ScripDetails details = Broadcast(scripCode);
-            long previous;
-            return details == null ? 0 : details.OI - (long.TryParse(details.pqfactor, out previous) ? previous : details.OI);
+            long previous, oi;
+            if (details == null || !long.TryParse(details.OI, out oi)) return 0;
+            return oi - (long.TryParse(details.pqfactor, out previous) ? previous : oi);
         }
 
         public static long GetOpenInterest(long scripCode, string exchange, object segment) { return GetOI(scripCode, exchange, segment); }

@@ -248,8 +248,8 @@ namespace CommonFrontEnd.Model
         private bool? _IsChangePercentUp0;
         public bool? IsChangePercentUp0 { get { return _IsChangePercentUp0; } set { Set(ref _IsChangePercentUp0, value); } }
 
-        private bool _IsFGBuyQTY;
-        public bool IsFGBuyQTY { get { return _IsFGBuyQTY; } set { Set(ref _IsFGBuyQTY, value); } }
+        private bool? _IsFGBuyQTY;
+        public bool? IsFGBuyQTY { get { return _IsFGBuyQTY; } set { Set(ref _IsFGBuyQTY, value); } }
 
         private bool? _IsFormula0;
         public bool? IsFormula0 { get { return _IsFormula0; } set { Set(ref _IsFormula0, value); } }
@@ -514,8 +514,8 @@ namespace CommonFrontEnd.Model
         private string _OTypeL0;
         public string OTypeL0 { get { return _OTypeL0; } set { Set(ref _OTypeL0, value); } }
 
-        private double _PFactorL0;
-        public double PFactorL0 { get { return _PFactorL0; } set { Set(ref _PFactorL0, value); } }
+        private string _PFactorL0;
+        public string PFactorL0 { get { return _PFactorL0; } set { Set(ref _PFactorL0, value); } }
 
         private string _PremDisc;
         public string PremDisc { get { return _PremDisc; } set { Set(ref _PremDisc, value); } }

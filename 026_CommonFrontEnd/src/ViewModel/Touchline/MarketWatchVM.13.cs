@@ -38,6 +38,8 @@ using Timer = System.Timers.Timer;
 
 namespace CommonFrontEnd.ViewModel.Touchline
 {
+    // The touchline view, which the namespace MarketWatch would otherwise hide.
+    using MarketWatch = CommonFrontEnd.View.Touchline.MarketWatch;
     public partial class MarketWatchVM : INotifyPropertyChanged
     {
         #region Public Methods

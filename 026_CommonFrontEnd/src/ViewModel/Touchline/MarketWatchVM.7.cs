@@ -46,7 +46,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
 				}
 				string segmentID = CommonFunctions.GetSegmentID(ObjTouchlineDataCollection[index].Scriptcode0);
 				// The row being updated is stored for other members of the view model to use.
-				this.index = index;
+				MarketWatchVM.index = index;
 				int scripCode = ObjTouchlineDataCollection[index].Scriptcode0;
 				// Four decimals apply when either the segment market or the market field matches
 				// the four-decimal market. Otherwise the precision is looked up per scrip and

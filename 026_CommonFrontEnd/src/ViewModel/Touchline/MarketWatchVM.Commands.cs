@@ -33,6 +33,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
         private void FetchMarketMovers(string moverKind, string group) => LoadMarketWatchLine(moverKind, group);
 
         private void UpdateGrid(int row, ScripDetails scripDetails) => UpdateTouchlineRow(row, scripDetails);
+        private void UpdateGrid(int row, ScripDetails scripDetails, int leg) => UpdateScripData(row, scripDetails, leg);
         private void UpdateMarketWatchLegItem(int row, ScripDetails scripDetails, int leg = 0) => UpdateScripData(row, scripDetails, leg);
         private static void ResetMarketWatchLegItem(MarketWatchModel item) => ResetTouchlineData(item);
         private void UpdateScripinWatch(object model, string updateType) => updateMarketWatchList(model, updateType);

@@ -23,6 +23,8 @@ namespace CommonFrontEnd.Model
         private string _callPutFlag;
 
         public long SeriesCode { get => _seriesCode; set { _seriesCode = value; NPC(식쌒()); } }
+        // The series code is the contract's scrip code, read under that name by the touchline.
+        public long ScripCode => SeriesCode;
         public string SeriesName { get => _seriesName; set { _seriesName = value; NPC(식식()); } }
         public string SeriesID { get => _seriesID; set { _seriesID = value; NPC(식싣()); } }
         /// <summary>

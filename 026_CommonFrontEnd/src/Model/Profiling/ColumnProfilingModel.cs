@@ -188,6 +188,10 @@ namespace CommonFrontEnd.Model.Profiling
 
 
 
+        // The profile and column names, read under these names by the touchline's profile menu.
+        public string PolicyName => ColProfile;
+        public string Columninfo => ColumnName;
+
         public event global::System.ComponentModel.PropertyChangedEventHandler PropertyChanged;
         /// <summary>
         /// Public so callers can raise a refresh for any property name, including an empty one

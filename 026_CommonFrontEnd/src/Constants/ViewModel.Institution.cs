@@ -9,11 +9,11 @@ namespace CommonFrontEnd.ViewModel.Institution
     }
 
     /// <summary>
-    /// Constants of InstitutionInstructionListAcknowledgeViewModel.
+    /// The application settings that InstitutionInstructionListAcknowledgeViewModel reads by description.
     /// </summary>
-    public static class AppSettings
+    public enum AppSettings
     {
-        public const string SaveWindowsPosition = "SaveWindowsPosition";
+        SaveWindowsPosition
     }
 
     /// <summary>

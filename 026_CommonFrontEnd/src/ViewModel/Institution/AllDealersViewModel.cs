@@ -19,7 +19,7 @@ namespace CommonFrontEnd.ViewModel.Institution
     /// View model for the all-dealers window. It is reached through GetInstance and shares one
     /// static view reference.
     /// </summary>
-    public class AllDealersViewModel : BaseViewModel
+    public partial class AllDealersViewModel : BaseViewModel
     {
         /// <summary>
         /// Created lazily by GetInstance and then reused, so later openings of the window keep this

@@ -22,6 +22,9 @@ using System.Windows.Documents;
 
 namespace CommonFrontEnd.ViewModel.Institution
 {
+    // The front end's own texts, not the global StringConstants of 008_Constants.
+    using StringConstants = CommonFrontEnd.Common.StringConstants;
+
     public class AllTradersViewModel : BaseViewModel
     {
         #region Public Variables

@@ -247,7 +247,7 @@ namespace CommonFrontEnd.ViewModel.Institution
 				AddSubMenuProfile = new ObservableCollection<String>();
 
 			AddSubMenuProfile.Clear();
-			ObservableCollection<String> collectioncustomProfile = CommonFunctions.LoadColumnProfileForWindows(screenName);
+			ObservableCollection<String> collectioncustomProfile = (ObservableCollection<String>)CommonFunctions.LoadColumnProfileForWindows(screenName);
 			foreach (var item in collectioncustomProfile)
 			{
 				AddSubMenuProfile.Add(item);
@@ -1583,7 +1583,7 @@ namespace CommonFrontEnd.ViewModel.Institution
 				responseModel.DisclosedQuantity = Convert.ToInt32(acknowledgeInstruction.DisclosedQuantity);
 				responseModel.Duration = Convert.ToInt16(acknowledgeInstruction.Duration);
 				responseModel.EndTime = Convert.ToString(acknowledgeInstruction.EndTime);
-				responseModel.IsEndTimeEOD = acknowledgeInstruction.IsEndTimeEOD ? (byte)1 : (byte)0;
+				responseModel.IsEndTimeEOD = acknowledgeInstruction.IsEndTimeEOD ? "1" : "0";
 				responseModel.Filler3 = 0;//for NSE change					
 				// A delete reason entered elsewhere takes precedence over the instruction's own
 				// text.
@@ -1595,13 +1595,13 @@ namespace CommonFrontEnd.ViewModel.Institution
 				{
 					responseModel.Instruction = Convert.ToString(acknowledgeInstruction.Instruction);
 				}
-				// Split instructions are sent as 0 and every other type as 1.
-				responseModel.InstructionType = acknowledgeInstruction.InstructionType == KeyMaps.InstructionType.SplitInstruction ? (byte)0 : (byte)1;
+				// The instruction type is sent by name, as the split instruction request sends it.
+				responseModel.InstructionType = acknowledgeInstruction.InstructionType.ToString();
 				responseModel.Interval = Convert.ToInt16(acknowledgeInstruction.Interval);
-				responseModel.IsManualInstruction = (byte)0;
-				responseModel.IsOnlineUMS = (byte)1;
-				responseModel.IsEndTimeCustom = acknowledgeInstruction.IsEndTimeCustom ? (byte)1 : (byte)0;
-				responseModel.IsMaxVolume = acknowledgeInstruction.IsMaxVolume ? (byte)1 : (byte)0;
+				responseModel.IsManualInstruction = "0";
+				responseModel.IsOnlineUMS = "1";
+				responseModel.IsEndTimeCustom = acknowledgeInstruction.IsEndTimeCustom ? "1" : "0";
+				responseModel.IsMaxVolume = acknowledgeInstruction.IsMaxVolume ? "1" : "0";
 				responseModel.SplitIncreamentalQuantity = acknowledgeInstruction.SplitIncreamentalQuantity;
 				responseModel.ParentInstructionID = Convert.ToInt32(acknowledgeInstruction.ParentInstructionID);
 				// Only an average price condition is sent as flag A. Every other condition is sent
@@ -1622,7 +1622,7 @@ namespace CommonFrontEnd.ViewModel.Institution
 				responseModel.SourceTrader = Convert.ToInt32(SharedMemories.ConnectionMasterMemory.GETInstance.TraderId);
 				responseModel.SplitInstructionID = Convert.ToInt32(acknowledgeInstruction.SplitInstructionID);
 				responseModel.StartTime = Convert.ToString(acknowledgeInstruction.StartTime);
-				responseModel.IsStartTime = acknowledgeInstruction.IsStartTime ? (byte)1 : (byte)0;
+				responseModel.IsStartTime = acknowledgeInstruction.IsStartTime ? "1" : "0";
 				responseModel.TargetMember = Convert.ToInt32(acknowledgeInstruction.InstMember);
 				responseModel.TargetTrader = Convert.ToInt32(acknowledgeInstruction.InstDealer);
 				responseModel.TradedQuantity = Convert.ToInt64(acknowledgeInstruction.TradedQuantity);
@@ -1630,7 +1630,7 @@ namespace CommonFrontEnd.ViewModel.Institution
 				responseModel.Filler4 = acknowledgeInstruction.InternalRemarksForSplit;
 
 				responseModel.InstructionTimeStamp = acknowledgeInstruction.LastUpdated;
-				responseModel.IsDeleted = acknowledgeInstruction.IsDeleted ? (byte)1 : (byte)0;
+				responseModel.IsDeleted = acknowledgeInstruction.IsDeleted ? "1" : "0";
 				responseModel.InstMember = responseModel.TargetMember;
 				responseModel.InstTrader = responseModel.TargetTrader;
 				responseModel.BoltMember = responseModel.SourceMember;

@@ -9,6 +9,9 @@ using System.Windows;
 
 namespace CommonFrontEnd.ViewModel.Order
 {
+    // The order entry window's view model (NormalOrderEntry.DataContext), read under another name.
+    using OrderControlVM = CommonFrontEnd.ViewModel.Order.OrderEntryVM;
+
     /// <summary>
     /// View model holding institutional orders in memory, newest first, and routing the selected
     /// one into the order entry window.

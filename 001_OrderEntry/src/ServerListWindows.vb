@@ -20,6 +20,10 @@ Public Class frmListActivityLog
     Public Sub RunTimeUpdate(ByVal pobjRecordHelper As RecordSplitter.RecordHelper)
         OpenReport()
     End Sub
+    ''' <summary>The log asked for again (the web or the exchange log, from the start).</summary>
+    Public Sub FindActivityLog(ByVal pblnWeb As Boolean, ByVal pblnFromStart As Boolean)
+        OpenReport()
+    End Sub
 End Class
 
 ''' <summary>The user's exercise and delivery requests.</summary>
@@ -50,6 +54,10 @@ Public Class frmInstitutionalClients
     Public Sub FindTrade(Optional ByVal pobjRecordHelper As Object = Nothing)
         OpenReport()
     End Sub
+    ''' <summary>The trades asked for again (with the values of the controls, with the prefix).</summary>
+    Public Sub FindTrades(ByVal pblnGetValuesFromControl As Boolean, ByVal pblnSetPrefix As Boolean)
+        OpenReport()
+    End Sub
 End Class
 
 ''' <summary>The securities lending and borrowing trades.</summary>
@@ -59,6 +67,18 @@ Public Class frmListSLBTrades
         MyBase.New(Constants.OrderConstants.URL_LIST_TRADE, "SLB Trades")
     End Sub
     Public Sub FindTrades(Optional ByVal pobjRecordHelper As Object = Nothing)
+        OpenReport()
+    End Sub
+    Public Sub RefreshControls()
+        OpenReport()
+    End Sub
+    Public Sub FindTrade(ByVal pblnGetValuesFromControl As Boolean, ByVal pblnSetPrefix As Boolean)
+        OpenReport()
+    End Sub
+    Public Sub SetPrefix(ByVal pblnSetPrefix As Boolean)
+    End Sub
+    ''' <summary>A trade of the feed: the trades are asked for again.</summary>
+    Public Sub FindTrades(ByVal pblnGetValuesFromControl As Boolean, ByVal pblnSetPrefix As Boolean, ByVal pstrTrdNum As String, ByVal pstrUsId As String, ByVal pstrExch As String, ByVal pstrToken As String, ByVal pstrTrdOrdNum As String, ByRef pobjRecordHelper As RecordSplitter.RecordHelper)
         OpenReport()
     End Sub
 End Class
@@ -89,6 +109,10 @@ Public Class frmIndices
             Return ctlList
         End Get
     End Property
+    ''' <summary>The list under the name module 퀭 (the second copy of modMDI's routines) reads it by.</summary>
+    Public Function 퀀() As InheritedList.InheritedList
+        Return ctlList
+    End Function
     Public Overrides Sub OpenReport(Optional ByVal pstrNames As String() = Nothing, Optional ByVal pstrValues As String() = Nothing)
         MyBase.OpenReport(New String() {"Source", "Segment"}, New String() {CStr(Indice.Source), CStr(Indice.Segment)})
     End Sub
@@ -130,4 +154,16 @@ End Class
 
 Public Class frmIndicesChart
     Inherits GUI.cmpForm
+End Class
+
+''' <summary>The NSE auction market watch: the auctions of the day, and their feed subscription.</summary>
+Public Class frmNSEAuctionMarketWatch
+    Inherits ServerListForm
+    Public Sub New()
+        MyBase.New(Constants.OrderConstants.URL_LIST_AUCTION, "NSE Auction Market Watch")
+    End Sub
+    ''' <summary>The subscription of the auctions to the feed, or its end.</summary>
+    Public Shared Function GetMessageString(ByVal pblnOpen As Boolean) As String
+        Return If(pblnOpen, "OPENAUCTION|", "CLOSEAUCTION|") & CStr(gobjUtilityLoginDetails.UserId) & "|" & gobjUtilityLoginDetails.LoginKeyValue
+    End Function
 End Class

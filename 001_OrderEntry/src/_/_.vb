@@ -295,7 +295,7 @@ Partial Friend Module 퀭
 
                 ' The task is started and not awaited, so this method returns before it finishes.
                 Try
-                    Dim t1 As Threading.Tasks.Task = Threading.Tasks.Task.Factory.StartNew(New Action(AddressOf kg))
+                    Dim t1 As Threading.Tasks.Task = System.Threading.Tasks.Task.Factory.StartNew(New System.Action(AddressOf kg))
                 Catch ex As Exception
                     Logger.WriteLog(큰퀊() & ex.Message)
                 End Try
@@ -390,7 +390,7 @@ Partial Friend Module 퀭
     Public Function 큸() As Boolean
         Try
             If 퀎퀯 Is Nothing Then
-                LocalDbUtility.OpenDatabase(퀎퀯, Constants.General.DATABASE_SCREENS, False)
+                Utilities.LocalDbUtility.OpenDatabase(퀎퀯, Constants.General.DATABASE_SCREENS, False)
             Else
                 If 퀎퀯.State = ConnectionState.Closed Then 퀎퀯.Open()
                 If 퀎퀯.State <> ConnectionState.Open Then

@@ -22,7 +22,7 @@ using System.Windows.Documents;
 
 namespace CommonFrontEnd.ViewModel.Institution
 {
-    // The front end's own texts, not the global StringConstants of 008_Constants.
+    // The constants of this part, not 008's StringConstants of the global namespace.
     using StringConstants = CommonFrontEnd.Common.StringConstants;
 
     public class AllTradersViewModel : BaseViewModel

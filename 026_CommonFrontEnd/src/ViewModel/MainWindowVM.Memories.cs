@@ -14,7 +14,7 @@ namespace CommonFrontEnd.ViewModel
     {
         public Dictionary<int, DealerTraderModel> DealerMemory { get; } = new Dictionary<int, DealerTraderModel>();
         public Dictionary<int, DealerTraderModel> TraderMemory { get; } = new Dictionary<int, DealerTraderModel>();
-        public Dictionary<long, BrokerEmpanelmentModel> BrokerEmpanelmentMemory { get; } = new Dictionary<long, BrokerEmpanelmentModel>();
+        public Dictionary<long, BrokerEmpanelmentModel> BrokerEmpanelmentMemory { get; set; } = new Dictionary<long, BrokerEmpanelmentModel>();
         public List<int> MappedDealersTraders { get; } = new List<int>();
         public Dictionary<int, string> InstMemberDealerInstruction { get; } = new Dictionary<int, string>();
 

@@ -225,7 +225,7 @@ namespace CommonFrontEnd.Processor.INST
                     // and screens below are built from them.
                     InstitutionAccessRightsViewModel.UserRights = eAuthenticationINSTResponse.Rights;
                     LoginScreenVM.UserAssignedRights = eAuthenticationINSTResponse.Rights;
-                    LoginScreenVM.GETInstanceLogin.LoginEnability();
+                    LoginScreenVM.GETInstanceLogin.ISBowAllowedLogout();
                     MemoryManager.RightsInitializeToscreens(eAuthenticationINSTResponse.UserRights);
                     if (SIngletonClass.GETInstance.IsZalvitroTerminal || SIngletonClass.GETInstance.IsInstTerminal)
                     {
@@ -246,7 +246,7 @@ namespace CommonFrontEnd.Processor.INST
                         MainWindowVM.parser.AddSetting(CommonConstants.InitSection, CommonConstants.CurBroadCasting, LoginScreenVM.CurBrdChk.ToString().ToUpper());
                         MainWindowVM.parser.AddSetting(CommonConstants.InitSection, CommonConstants.CmtyBroadCasting, LoginScreenVM.CommodityBrdChk.ToString().ToUpper());
                         MainWindowVM.parser.SaveSettings();
-                        LoginScreenVM.GETInstanceLogin.InstitutionRelatedProcess();
+                        LoginScreenVM.GETInstanceLogin.AssignInstTerminalRole();
                         MainWindowVM.GetInstance.UpdateInstMenuItem();
                         MainWindowVM.GetInstance.IntializeRightsForInstMenuItem();
                         MainWindowVM.AssignTitle();
@@ -467,7 +467,7 @@ namespace CommonFrontEnd.Processor.INST
             {
                 SIngletonClass.GETInstance.IsLoggedIN = false;
                 LoginScreenVM.GETInstanceLogin.LoginEnabilityOpp = false;
-                LoginScreenVM.GETInstanceLogin.LoginEnability();
+                LoginScreenVM.GETInstanceLogin.ISBowAllowedLogout();
                 MainWindowVM.GetInstance.UpdateInstMenuItem();
                 MainWindowVM.AssignTitle();
                 var objLoginScreenWindow = Application.Current.Windows.OfType<LoginScreen>().SingleOrDefault();
@@ -1143,7 +1143,7 @@ namespace CommonFrontEnd.Processor.INST
         {
             if (eInstituteDealerCloneMappingResponse != null)
             {
-                DealerTraderCloneMapService.GetInstance.ClonedTerminalDealerMappingResponse(eInstituteDealerCloneMappingResponse);
+                DealerCloneMappingVM.GetInstance.ReceiveCloneMappingResponse(eInstituteDealerCloneMappingResponse);
             }
         }
 
@@ -1397,7 +1397,7 @@ namespace CommonFrontEnd.Processor.INST
                 if (InstitutionParentSplitInstructionViewModel.parentQuickSplitWindow != null)
                 {
                     //Quick split screen may already be closed.
-                    ParentQuickSplitViewModel.GetInstance.ParentQuickSplitEnable = true;
+                    ParentQuickSplitVM.GetInstance.ParentQuickSplitEnable = true;
                 }
                 // On non-INST terminals the list's modify and delete commands are re-enabled once
                 // any reply arrives.
@@ -1712,7 +1712,7 @@ namespace CommonFrontEnd.Processor.INST
 
         public void ProcessEInstituteBrokerLimitsResponse(EInstituteBrokerLimitsResponse eInstituteBrokerLimitsResponse)
         {
-            BrokerLimitsDetailVM.GetInstance.ProcessEInstituteBrokerLimitsResponse(eInstituteBrokerLimitsResponse);
+            LimitManagementVM.GetInstance.ProcessLimitManagementResponse(eInstituteBrokerLimitsResponse);
 
             // Only default-tag replies update limits. Brokers of type 1 take the daily
             // institutional limit and type 2 the daily non-institutional one, while other types

@@ -15,7 +15,7 @@ namespace CommonFrontEnd.View.Institution
         {
             InitializeComponent();
 
-            DataContext = ViewModel.Limit.LimitManagementViewModel.GetInstance;
+            DataContext = ViewModel.Institution.LimitManagementVM.GetInstance;
             SourceInitialized += OnWindowSourceInitialized;
         }
         /// <summary>
@@ -28,7 +28,7 @@ namespace CommonFrontEnd.View.Institution
             e.Cancel = true;
             // Clearing ReplyBox on close means a reopened window starts without the last reply,
             // since the view model instance is shared.
-            ViewModel.Limit.LimitManagementViewModel.GetInstance.ReplyBox = string.Empty;
+            ViewModel.Institution.LimitManagementVM.GetInstance.ReplyBox = string.Empty;
             CommonFunctions.SetWindowsLocation(this);
 
             if (Owner != null)

@@ -3,7 +3,7 @@ namespace CommonFrontEnd.Controls
     /// <summary>
     /// Label of the front end's forms.
     /// </summary>
-    public class LabelControl : System.Windows.Controls.Label
+    public partial class LabelControl : System.Windows.Controls.Label
     {
     }
 }

@@ -1,4 +1,5 @@
 using System.Windows;
+using CommonFrontEnd.ViewModel;
 using CommonFrontEnd.ViewModel.Institution;
 
 namespace CommonFrontEnd.View.Institution

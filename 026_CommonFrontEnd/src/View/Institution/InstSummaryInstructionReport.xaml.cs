@@ -14,7 +14,7 @@ namespace CommonFrontEnd.View.Institution
         public InstSummaryInstructionReport()
         {
             InitializeComponent();
-            DataContext = ViewModel.Institution.InstSummaryInstructionReportVM.GetInstance;
+            DataContext = ViewModel.Institution.InstSummaryReportVM.GetInstance;
             Owner = Application.Current.MainWindow;
             SourceInitialized += OnWindowSourceInitialized;
         }

@@ -197,7 +197,7 @@ namespace CommonFrontEnd.View.Institution
                 {
                     dataToSend = File.CreateText(path);
                 }
-                foreach (string newColumn in Common.CommonCls.ErrorCollection)
+                foreach (string newColumn in ViewModel.Institution.ParentBatchVM.ErrorCollection)
                 {
                     ErrorneousCollection.Add(newColumn);
                     if (dataToSend != null)
@@ -206,14 +206,14 @@ namespace CommonFrontEnd.View.Institution
                         // IDs pair with errors in order. For example, with IDs [A, B] and errors
                         // [e1, e2, e3], the file gets "A - e1" and "B - e2", and e3 is not
                         // written.
-                        if (Common.CommonCls.GlobaleUserInstID.Count > 0)
+                        if (ViewModel.Institution.ParentBatchVM.GlobaleUserInstID.Count > 0)
                         {
                             // The loop always stops after one pass because of the break; it acts
                             // as a single step on index 0.
-                            for (int i = 0; i < Common.CommonCls.GlobaleUserInstID.Count; i++)
+                            for (int i = 0; i < ViewModel.Institution.ParentBatchVM.GlobaleUserInstID.Count; i++)
                             {
-                                dataToSend.WriteLine(Common.CommonCls.GlobaleUserInstID[i] + " - " + newColumn);
-                                Common.CommonCls.GlobaleUserInstID.RemoveAt(0);
+                                dataToSend.WriteLine(ViewModel.Institution.ParentBatchVM.GlobaleUserInstID[i] + " - " + newColumn);
+                                ViewModel.Institution.ParentBatchVM.GlobaleUserInstID.RemoveAt(0);
                                 break;
                             }
                         }

@@ -43,8 +43,13 @@ Partial Class frmMultiLegMW
         Public Const C_PARAM_USER_ID As String = "C_PARAM_USER_ID"
     End Class
 
+    ''' <summary>The key map, which the main window runs (CallKeyMappedFunction).</summary>
     Friend NotInheritable Class ApplicationUtils
-        Public Const KeyMapping As String = "KeyMapping"
+        Public Shared ReadOnly Property KeyMapping As frmMDI
+            Get
+                Return gfrmMDIMain
+            End Get
+        End Property
     End Class
 
     Friend Sub AssignAuditDetails(Optional ByVal p1 As Object = Nothing)
@@ -116,7 +121,15 @@ Partial Class frmMultiLegMW
 
     Friend Const CONTRACT_TEXT As String = "CONTRACT_TEXT"
 
-    Friend ConvKeyEventArgs As Object() = New Object(99) {}
+    ''' <summary>A key of the WPF grid as a Windows Forms key event: the key with the held modifiers.</summary>
+    Friend Function ConvKeyEventArgs(ByVal e As System.Windows.Input.KeyEventArgs) As KeyEventArgs
+        Dim lenmKeys As Keys = CType(System.Windows.Input.KeyInterop.VirtualKeyFromKey(e.Key), Keys)
+        Dim lenmModifiers As System.Windows.Input.ModifierKeys = System.Windows.Input.Keyboard.Modifiers
+        If (lenmModifiers And System.Windows.Input.ModifierKeys.Control) <> 0 Then lenmKeys = lenmKeys Or Keys.Control
+        If (lenmModifiers And System.Windows.Input.ModifierKeys.Shift) <> 0 Then lenmKeys = lenmKeys Or Keys.Shift
+        If (lenmModifiers And System.Windows.Input.ModifierKeys.Alt) <> 0 Then lenmKeys = lenmKeys Or Keys.Alt
+        Return New KeyEventArgs(lenmKeys)
+    End Function
 
     Friend createFormatedRecord As Object() = New Object(99) {}
 
@@ -222,7 +235,12 @@ Partial Class frmMultiLegMW
     Friend Sub fnSaveMutiLeg(Optional ByVal p1 As Object = Nothing)
     End Sub
 
-    Friend Sub fnScriptSearch(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing, Optional ByVal p4 As Object = Nothing)
+    ''' <summary>
+    ''' Opens the contract search for the watch: the main module's ShowScripSearchForm, under the
+    ''' name the watch calls it by.
+    ''' </summary>
+    Friend Sub fnScriptSearch(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByRef pobjSearchFormObject As Search.frmSearchContracts, ByVal pobjCallerForm As Object, ByVal pobjMdiParent As Form, ByVal pstrReceiveScripsFucnName As String, Optional ByVal pstrSymbol As String = "", Optional ByVal pstrInstrumentName As String = "", Optional ByVal pstrOptionType As String = "", Optional ByVal pstrExpiryDate As String = "", Optional ByVal pstrSeries As String = "", Optional ByVal pblnAutoRefresh As Boolean = True, Optional ByVal pblnMultiSelect As Boolean = True)
+        ShowScripSearchForm(pintExchangeId, pintMarketId, pobjSearchFormObject, pobjCallerForm, pobjMdiParent, pstrReceiveScripsFucnName, pstrSymbol, pstrInstrumentName, pstrOptionType, pstrExpiryDate, pstrSeries, pblnAutoRefresh, pblnMultiSelect)
     End Sub
 
     Friend Const FORMNAME_CONTRACT_BSEEGR As String = "FORMNAME_CONTRACT_BSEEGR"

@@ -1,6 +1,7 @@
 using System.Windows;
 using CommonFrontEnd.ViewModel;
 using CommonFrontEnd.ViewModel.Institution;
+using CommonFrontEnd.ViewModel;
 
 namespace CommonFrontEnd.View.Institution
 {

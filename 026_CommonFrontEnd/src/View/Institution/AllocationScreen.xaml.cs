@@ -7,9 +7,6 @@ using AllocationViewModel = 슥.AllocationViewModel;
 
 namespace CommonFrontEnd.View.Institution
 {
-    // The allocation screen's view model, among the pieces of namespace 슥.
-    using AllocationViewModel = 슥.AllocationViewModel;
-
     public partial class AllocationScreen
     {
 

@@ -1,7 +1,6 @@
 using System.Windows;
 using CommonFrontEnd.ViewModel;
 using CommonFrontEnd.ViewModel.Institution;
-using CommonFrontEnd.ViewModel;
 
 namespace CommonFrontEnd.View.Institution
 {

@@ -15,6 +15,7 @@ namespace CommonFrontEnd.Processor.Trade
 {
     // The login session (MarketWatch.Shared.SessionData) read under another name.
     using GlobalDataManager = MarketWatch.Shared.SessionData;
+    using GlobalDataSource = CommonFrontEnd.Global.GlobalDataSource;
     /// <summary>
     /// Shared conversion from exchange trade replies to TradeUMS records for the trader and admin
     /// screens, for both download (Controller) and online (ControllerOnline) states.
@@ -93,6 +94,15 @@ namespace CommonFrontEnd.Processor.Trade
                 oTradeUMS.RateInRupees = Convert.ToDecimal(oTradeUMS.Rate / Math.Pow(10, 2));
                 oTradeUMS.RateInRupeesString = string.Format("{0:0000.00}", oTradeUMS.RateInRupees);
             }
+        }
+
+        /// <summary>
+        /// The download processors name the reply by its message type: the online reply is
+        /// processed as an online trade, the others as downloaded ones.
+        /// </summary>
+        public TradeUMS ProcessRawResponse(EBaseTradeReply oEBaseTradeReply, int messageType)
+        {
+            return ProcessRawResponse(oEBaseTradeReply, messageType == MessageTypes.ADMIN_ONLINE_TRADE_REPLY ? ControllerType.ControllerOnline.ToString() : ControllerType.Controller.ToString());
         }
 
         /// <summary>

@@ -3,7 +3,7 @@ namespace CommonFrontEnd.ViewModel.Login
     /// <summary>
     /// The view model of the trader password reset window.
     /// </summary>
-    public class TraderPasswordResetVM : BaseViewModel
+    public partial class TraderPasswordResetVM : BaseViewModel
     {
     }
 }

@@ -1,6 +1,6 @@
 using System.Windows;
-using CommonFrontEnd.ViewModel.Institution;
 using CommonFrontEnd.ViewModel;
+using CommonFrontEnd.ViewModel.Institution;
 
 namespace CommonFrontEnd.View.Institution
 {

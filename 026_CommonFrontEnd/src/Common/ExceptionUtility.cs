@@ -35,6 +35,14 @@ namespace CommonFrontEnd.Common
         }
 
         /// <summary>
+        /// The time the error was caught is logged with it.
+        /// </summary>
+        public static void LogError(Exception ex, long value, DateTime time)
+        {
+            LogError(ex, value, time.ToString());
+        }
+
+        /// <summary>
         /// The module and file numbers of the screen that caught the exception are logged with it.
         /// </summary>
         public static void LogError(Exception ex, int module, int file)

@@ -7,6 +7,8 @@ using CommonFrontEnd.Model;
 using CommonFrontEnd.SharedMemories;
 using CommonFrontEnd.Model.Trade;
 using System.Windows.Documents;
+// The broadcast memory of the scrips' last prices, read here under this name.
+using InitEndPriceLoad = BroadcastMaster.BroadcastMasterMemory;
 
 namespace CommonFrontEnd.Processor
 {

@@ -22,6 +22,7 @@ using CommonFrontEnd.ViewModel.Auction;
 using CommonFrontEnd.Model.Auction;
 using CommonFrontEnd.ViewModel.Institution;
 using SubscribeList;
+using AUCTIONMPBDETNFCAST = BroadcastReceiver.AUCTIONMPBDETNFCAST;
 using System.Windows.Forms;
 
 namespace CommonFrontEnd.ViewModel

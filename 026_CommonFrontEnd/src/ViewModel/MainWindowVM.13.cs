@@ -616,7 +616,7 @@ public sealed partial class MainWindowVM : BaseViewModel, INotifyPropertyChanged
             }
             finally
             {
-                PersonalDownload objPersonalDownload = new PersonalDownload();
+                View.PersonalDownload.PersonalDownload objPersonalDownload = new View.PersonalDownload.PersonalDownload();
                 objPersonalDownload.Activate();
                 objPersonalDownload.Show();
                 CommonFunctions.AddInWindowsDict(objPersonalDownload);

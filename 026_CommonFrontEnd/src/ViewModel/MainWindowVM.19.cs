@@ -329,7 +329,7 @@ namespace CommonFrontEnd.ViewModel
         
         public void TraderTickerMenuClick(HotKey _HitKey)
         {
-            TradeTicker tt = System.Windows.Application.Current.Windows.OfType<TradeTicker>().FirstOrDefault();
+            View.TradeTicker.TradeTicker tt = System.Windows.Application.Current.Windows.OfType<View.TradeTicker.TradeTicker>().FirstOrDefault();
             // The ticker is loaded only when a TradeTicker window already exists. If none is open,
             // this hot key does nothing.
             if (tt != null)

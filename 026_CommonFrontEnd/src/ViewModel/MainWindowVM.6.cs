@@ -212,7 +212,7 @@ namespace CommonFrontEnd.ViewModel
             if (UtilityAuctionDetails.GetInstance.IsMapsConnected == 0)
             {
                 UtilityAuctionDetails.GetInstance.IsMapsConnected = 1;
-                AuctionOrderRequestProcessor processor = new AuctionOrderRequestProcessor(new Auction());
+                AuctionOrderRequestProcessor processor = new AuctionOrderRequestProcessor(new Processor.Auction.Auction());
                 processor.ProcessRequest(ConstantMessages.RegisterAuctionBroadcast);
                 // The requested screen name is stored so that the reply to the auction broadcast
                 // registration knows which window to open.
@@ -241,7 +241,7 @@ namespace CommonFrontEnd.ViewModel
                 {
                     if (!UtilityAuctionDetails.GetInstance.IsAuctionPrsonalDwnldComplt && UtilityAuctionDetails.GetInstance.IsAuctionConnected)
                     {
-                        AuctionOrderRequestProcessor processor = new AuctionOrderRequestProcessor(new Auction());
+                        AuctionOrderRequestProcessor processor = new AuctionOrderRequestProcessor(new Processor.Auction.Auction());
                         processor.ProcessRequest(ConstantMessages.AuctionLotSize);
                     }
                 }

@@ -954,22 +954,22 @@ namespace CommonFrontEnd.ViewModel.Admin
                                     switch (Status)
                                     {
                                         case '1':
-                                            ob.Status = CommonFrontEnd.SharedMemories.Status.ENABLED;
+                                            ob.Status = CommonFrontEnd.Status.ENABLED;
                                             break;
                                         case '2':
-                                            ob.Status = CommonFrontEnd.SharedMemories.Status.DISABLED;
+                                            ob.Status = CommonFrontEnd.Status.DISABLED;
                                             break;
                                         case '3':
-                                            ob.Status = CommonFrontEnd.SharedMemories.Status.GFD_EXPIRED;
+                                            ob.Status = CommonFrontEnd.Status.GFD_EXPIRED;
                                             break;
                                         case '4':
-                                            ob.Status = CommonFrontEnd.SharedMemories.Status.EXPIRED;
+                                            ob.Status = CommonFrontEnd.Status.EXPIRED;
                                             break;
                                         case '5':
-                                            ob.Status = CommonFrontEnd.SharedMemories.Status.ACTIVE;
+                                            ob.Status = CommonFrontEnd.Status.ACTIVE;
                                             break;
                                         default:
-                                            ob.Status = CommonFrontEnd.SharedMemories.Status.BLANK;
+                                            ob.Status = CommonFrontEnd.Status.BLANK;
                                             break;
                                     }
                                     ob.Mobile = (new String(reader.ReadChars(15))).Replace("\0", "");

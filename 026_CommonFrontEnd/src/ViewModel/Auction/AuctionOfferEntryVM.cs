@@ -25,6 +25,7 @@ using MessageBox = System.Windows.MessageBox;
 namespace CommonFrontEnd.ViewModel.Auction
 {
     using StringConstants = CommonFrontEnd.Common.StringConstants;
+    using AUCTIONMPBDETNFCAST = BroadcastReceiver.AUCTIONMPBDETNFCAST;
     public class AuctionOfferEntryVM : BaseViewModel
     {
         private ObservableCollection<string> _ScripNameCollection = new ObservableCollection<string>();

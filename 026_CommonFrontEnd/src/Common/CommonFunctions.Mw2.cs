@@ -20,5 +20,17 @@ namespace CommonFrontEnd.Common
             }
             return GetPrice(scripCode);
         }
+
+        /// <summary>A scrip's code from its id; the id map holds the exchange's and segment's scrips alike.</summary>
+        public static long GetScripCodeFromScripID(string scripId, string exchange, string segment)
+        {
+            return GetScripCodeFromScripID(scripId);
+        }
+
+        /// <summary>Saves the place of the window that a location-changed command hands on.</summary>
+        public static void SetWindowsLocation(object window)
+        {
+            SetWindowsLocation(window as System.Windows.Window);
+        }
     }
 }

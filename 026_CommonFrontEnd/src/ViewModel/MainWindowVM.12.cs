@@ -740,7 +740,7 @@ namespace CommonFrontEnd.ViewModel
         private void AssignMenuShortCutKeys()
         {
             #region Menu For Admin
-            if (SettingsManager.GETInstance.Role?.ToLower() == Role.Admin.ToString().ToLower())
+            if (SettingsManager.GETInstance.Role?.ToLower() == Enumerations.Role.Admin.ToString().ToLower())
             {
                 if (ShortCutKeysFlag == UI.TwoClick)
                 {
@@ -759,7 +759,7 @@ namespace CommonFrontEnd.ViewModel
             }
             #endregion
             #region Menu For Trader
-            else if (SettingsManager.GETInstance.Role?.ToLower() == Role.Trader.ToString().ToLower())
+            else if (SettingsManager.GETInstance.Role?.ToLower() == Enumerations.Role.Trader.ToString().ToLower())
             {
                 if (ShortCutKeysFlag == UI.ThreeClick)
                 {

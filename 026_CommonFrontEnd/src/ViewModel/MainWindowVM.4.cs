@@ -79,7 +79,7 @@ namespace CommonFrontEnd.ViewModel
                         {
                             // The role is compared case-insensitively against Admin and InstAdmin.
                             // A null Role matches neither, so nothing is shown.
-                            if (GETInstance.Role?.ToLower() == Role.Admin.ToString().ToLower() || GETInstance.Role?.ToLower() == Role.InstAdmin.ToString().ToLower())
+                            if (GETInstance.Role?.ToLower() == Enumerations.Role.Admin.ToString().ToLower() || GETInstance.Role?.ToLower() == Enumerations.Role.InstAdmin.ToString().ToLower())
                             {
                                 MessageBoxResult result = System.Windows.MessageBox.Show(Resource.INVALID_USRROLE, Resource.AUTHORISATION, MessageBoxButton.YesNo, MessageBoxImage.Exclamation);
                                 // Registration runs only on an explicit Yes. Choosing No leaves
@@ -121,7 +121,7 @@ namespace CommonFrontEnd.ViewModel
         {
             // Admin is excluded by an exact, case-sensitive string match on Role. Every other
             // logged-in role may open slicing.
-            if (GETInstance.IsLoggedIN && GETInstance.Role != Role.Admin.ToString())
+            if (GETInstance.IsLoggedIN && GETInstance.Role != Enumerations.Role.Admin.ToString())
             {
                 var OrderSlicingWindow = Application.Current.Windows.OfType<OrderSlicingView>().FirstOrDefault();
                 if (OrderSlicingWindow != null)
@@ -515,7 +515,7 @@ namespace CommonFrontEnd.ViewModel
                 // For BrokerAdmin with a visible order-entry window and BSEMF selected in the
                 // scrip watch, the selected scrip is opened. In every other case the first key of
                 // the ZALVITRO commodity master is looked up instead.
-                if (GETInstance.Role?.ToLower() == Role.BrokerAdmin.ToString() && _window != null && _window.IsVisible && ScripWatchVM.GetInstance.ScripSelectedSegment == Segment.BSEMF.ToString())
+                if (GETInstance.Role?.ToLower() == Enumerations.Role.BrokerAdmin.ToString() && _window != null && _window.IsVisible && ScripWatchVM.GetInstance.ScripSelectedSegment == Segment.BSEMF.ToString())
                 {
                     // The scrip opens only when the scrip code list is non-empty. Convert.ToInt32
                     // throws if ScripCodeSelected is not numeric.

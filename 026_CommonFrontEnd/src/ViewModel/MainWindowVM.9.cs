@@ -203,7 +203,7 @@ namespace CommonFrontEnd.ViewModel
             // Institutional dealers get the parent-instruction form instead of the order windows.
             // Even then, F1 and F2 act only while the manual add/update/delete flag is set.
             // Otherwise the keys are ignored.
-            if (SocketConnection.GETInstance.IsInstTerminal && SocketConnection.GETInstance.Role == Role.InstDealer.ToString())
+            if (SocketConnection.GETInstance.IsInstTerminal && SocketConnection.GETInstance.Role == Enumerations.Role.InstDealer.ToString())
             {
                 if (SocketConnection.GETInstance.IsLoggedIN)
                 {
@@ -242,7 +242,7 @@ namespace CommonFrontEnd.ViewModel
             // form into fresh-entry mode for the requested side.
             if (SocketConnection.GETInstance.IsLoggedIN)
             {
-                if (SocketConnection.GETInstance.Role == Role.InstDealer.ToString())
+                if (SocketConnection.GETInstance.Role == Enumerations.Role.InstDealer.ToString())
                 {
                     var win = Application.Current.Windows.OfType<InstitutionParentInstructionView>().FirstOrDefault();
                     if (win != null)
@@ -302,7 +302,7 @@ namespace CommonFrontEnd.ViewModel
         {
             if (SocketConnection.GETInstance.IsLoggedIN)
             {
-                if (SocketConnection.GETInstance.Role != Role.Admin.ToString())
+                if (SocketConnection.GETInstance.Role != Enumerations.Role.Admin.ToString())
                 {
 
                     if (UtilityOrderDetails.GETInstance.CurrentOrderEntry?.ToLower() == OrderEntryWindow.Normal.ToString().ToLower())

@@ -16,6 +16,8 @@ using IniFileReadUtility = CommonFrontEnd.SharedMemories.TerminalConfiguration;
 
 namespace CommonFrontEnd.ViewModel.Admin
 {
+    // The extranet addresses of the terminal settings read under another name.
+    using IniFileReadUtility = CommonFrontEnd.SharedMemories.TerminalConfiguration;
     // The login session (MarketWatch.Shared.SessionData) read under another name.
     using ServerConfigurationInfo = MarketWatch.Shared.SessionData;
     class Upload_Generate_VM: BaseViewModel

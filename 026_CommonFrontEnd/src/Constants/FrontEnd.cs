@@ -482,7 +482,7 @@ namespace CommonFrontEnd
     /// <summary>
     /// Constants of Upload_Generate_VM, MasterSharedMemory, GroupWiseLimitsVM.
     /// </summary>
-    public static partial class Status
+    public static class Status
     {
         public const string Allowed = "Allowed";
         public const string CLIENT_ALL = "CLIENT_ALL";

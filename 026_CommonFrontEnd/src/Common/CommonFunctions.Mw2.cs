@@ -26,11 +26,5 @@ namespace CommonFrontEnd.Common
         {
             return GetScripCodeFromScripID(scripId);
         }
-
-        /// <summary>Saves the place of the window that a location-changed command hands on.</summary>
-        public static void SetWindowsLocation(object window)
-        {
-            SetWindowsLocation(window as System.Windows.Window);
-        }
     }
 }

@@ -11,8 +11,6 @@ using System.IO.Compression;
 using System.Linq;
 using System.Text;
 using System.Windows;
-// The extranet addresses of the terminal's settings, read here under this name.
-using IniFileReadUtility = CommonFrontEnd.SharedMemories.TerminalConfiguration;
 
 namespace CommonFrontEnd.ViewModel.Admin
 {

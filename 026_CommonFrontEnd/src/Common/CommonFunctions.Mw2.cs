@@ -20,11 +20,5 @@ namespace CommonFrontEnd.Common
             }
             return GetPrice(scripCode);
         }
-
-        /// <summary>A scrip's code from its id; the id map holds the exchange's and segment's scrips alike.</summary>
-        public static long GetScripCodeFromScripID(string scripId, string exchange, string segment)
-        {
-            return GetScripCodeFromScripID(scripId);
-        }
     }
 }

@@ -1,9 +1,11 @@
 namespace CommonFrontEnd.Common
 {
     /// <summary>
-    /// Which of the broadcast windows (news, session, VaR, open interest) the main window has opened.
+    /// The login session's state read under this name (Globals.GETInstance.MemberId, kept once in
+    /// SIngletonClass), and which of the broadcast windows (news, session, VaR, open interest) the main
+    /// window has opened.
     /// </summary>
-    public static class Globals
+    public class Globals : SharedMemories.SIngletonClass
     {
         public static bool NewsWindowOpen;
         public static bool SessionWindowOpen;

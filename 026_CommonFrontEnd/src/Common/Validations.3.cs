@@ -10,8 +10,6 @@ using CommonFrontEnd.Common;
 
 namespace CommonFrontEnd.Common
 {
-    // The login session (MarketWatch.Shared.SessionData) read under another name.
-    using Globals = MarketWatch.Shared.SessionData;
     public abstract partial class Validations
     {
         /// <summary>

@@ -24,6 +24,8 @@ namespace CommonFrontEnd.SharedMemories
         public char ParticipantStatus { get; set; }
         public char DeleteFlag { get; set; }
         public string InfoDate { get; set; }
+        /// <summary>The code a client's profile names, checked against the codes read.</summary>
+        public string CPCodeDerivativeValue { get { return ParticipantId; } }
     }
 
     /// <summary>

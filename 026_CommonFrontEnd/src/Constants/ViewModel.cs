@@ -74,7 +74,7 @@ namespace CommonFrontEnd.ViewModel
     /// <summary>
     /// Constants of MainWindowVM.
     /// </summary>
-    public static class BoltPro
+    public class BoltPro
     {
         public const string EquityIP1BCastProd = "127.0.0.1";
         public const int EquityPort1BCastProd = 5177;

@@ -182,7 +182,7 @@ namespace CommonFrontEnd.ViewModel
                                             // Finds the touch-line row whose ScripId matches the
                                             // auction master entry; -1 when the scrip is not on
                                             // the auction touch line.
-                                            int index = AuctionTouchLineVM.AucTouchLineData.IndexOf(AuctionTouchLineVM.AucTouchLineData.Where(x => x.ScripId == scripid).FirstOrDefault());
+                                            int index = AuctionTouchLineVM.AucTouchLineData.IndexOf(AuctionTouchLineVM.AucTouchLineData.Where(x => x.ScripID == scripid).FirstOrDefault());
                                             if (index > -1)
                                             {
                                                 // Rates arrive as integers in hundredths, e.g. 12345

@@ -35,6 +35,14 @@ namespace CommonFrontEnd.Common
         }
 
         /// <summary>
+        /// The time the error was caught is logged with it.
+        /// </summary>
+        public static void LogError(Exception ex, long value, DateTime time)
+        {
+            LogError(ex, value, time.ToString());
+        }
+
+        /// <summary>
         /// The method that caught the exception is logged with it.
         /// </summary>
         public static void LogError(Exception ex, long value, System.Reflection.MethodBase method)

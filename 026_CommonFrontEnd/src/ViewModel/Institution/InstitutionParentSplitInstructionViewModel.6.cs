@@ -1,3 +1,4 @@
+using ScripDetails = BroadcastReceiver.ScripDetails;
 using System;
 
 using System.Collections.Generic;
@@ -470,15 +471,15 @@ namespace CommonFrontEnd.ViewModel.Institution
 
             {
 
-                ButtonSplitInstructionVisibility = Visibility.Visible;
+                ButtonSplitInstructionVisibility = Visibility.Visible.ToString();
 
-                ButtonParentInstructionVisibility = Visibility.Visible;
+                ButtonParentInstructionVisibility = Visibility.Visible.ToString();
 
-                ButtonSplitInParentInstructionVisibility = Visibility.Visible;
+                ButtonSplitInParentInstructionVisibility = Visibility.Visible.ToString();
 
-                ButtonSFTPInParentInstructionVisibility = Visibility.Visible;
+                ButtonSFTPInParentInstructionVisibility = Visibility.Visible.ToString();
 
-                ButtonCloneVisibility = Visibility.Visible;
+                ButtonCloneVisibility = Visibility.Visible.ToString();
 
             }
 
@@ -486,17 +487,17 @@ namespace CommonFrontEnd.ViewModel.Institution
 
             {
 
-                ButtonSplitInParentInstructionVisibility = Visibility.Hidden;
+                ButtonSplitInParentInstructionVisibility = Visibility.Hidden.ToString();
 
 
 
-                ButtonSplitInstructionVisibility = Visibility.Hidden;
+                ButtonSplitInstructionVisibility = Visibility.Hidden.ToString();
 
-                ButtonParentInstructionVisibility = Visibility.Hidden;
+                ButtonParentInstructionVisibility = Visibility.Hidden.ToString();
 
-                ButtonSFTPInParentInstructionVisibility = Visibility.Hidden;
+                ButtonSFTPInParentInstructionVisibility = Visibility.Hidden.ToString();
 
-                ButtonCloneVisibility = Visibility.Visible;
+                ButtonCloneVisibility = Visibility.Visible.ToString();
 
             }
 
@@ -508,13 +509,13 @@ namespace CommonFrontEnd.ViewModel.Institution
 
             {
 
-                ButtonSplitInParentInstructionVisibility = Visibility.Visible;
+                ButtonSplitInParentInstructionVisibility = Visibility.Visible.ToString();
 
-                ButtonSplitInstructionVisibility = Visibility.Visible;
+                ButtonSplitInstructionVisibility = Visibility.Visible.ToString();
 
-                ButtonSFTPInParentInstructionVisibility = Visibility.Hidden;
+                ButtonSFTPInParentInstructionVisibility = Visibility.Hidden.ToString();
 
-                ButtonCloneVisibility = Visibility.Visible;
+                ButtonCloneVisibility = Visibility.Visible.ToString();
 
 
 
@@ -524,7 +525,7 @@ namespace CommonFrontEnd.ViewModel.Institution
 
             {
 
-                ButtonCloneVisibility = Visibility.Hidden;
+                ButtonCloneVisibility = Visibility.Hidden.ToString();
 
             }
 
@@ -544,15 +545,15 @@ namespace CommonFrontEnd.ViewModel.Institution
 
             {
 
-                DealerNameVisibility = Visibility.Hidden;
+                DealerNameVisibility = Visibility.Hidden.ToString();
 
-                ScripIDVisibility = Visibility.Hidden;
+                ScripIDVisibility = Visibility.Hidden.ToString();
 
-                ParentIDVisibility = Visibility.Hidden;
+                ParentIDVisibility = Visibility.Hidden.ToString();
 
-                BuySellVisibility = Visibility.Hidden;
+                BuySellVisibility = Visibility.Hidden.ToString();
 
-                AccountVisibility = Visibility.Hidden;
+                AccountVisibility = Visibility.Hidden.ToString();
 
 
 
@@ -562,15 +563,15 @@ namespace CommonFrontEnd.ViewModel.Institution
 
             {
 
-                DealerNameVisibility = Visibility.Visible;
+                DealerNameVisibility = Visibility.Visible.ToString();
 
-                ParentIDVisibility = Visibility.Visible;
+                ParentIDVisibility = Visibility.Visible.ToString();
 
-                ScripIDVisibility = Visibility.Visible;
+                ScripIDVisibility = Visibility.Visible.ToString();
 
-                BuySellVisibility = Visibility.Visible;
+                BuySellVisibility = Visibility.Visible.ToString();
 
-                AccountVisibility = Visibility.Visible;
+                AccountVisibility = Visibility.Visible.ToString();
 
             }
 
@@ -1303,7 +1304,7 @@ namespace CommonFrontEnd.ViewModel.Institution
 
                             {
 
-                                BrokerEmpanelmentModel brokerEmpanelmentModel = MainWindowVM.GetInstance.BrokerEmpanelmentMemory.Values.Where(p => p.MemberID == mainInstructionModel.MemberID).FirstOrDefault();
+                                BrokerEmpanelmentModel brokerEmpanelmentModel = MainWindowVM.GetInstance.BrokerEmpanelmentMemory.Values.Where(p => p.BrokerId == mainInstructionModel.MemberID).FirstOrDefault();
 
                                 if (brokerEmpanelmentModel != null)
 

@@ -11,10 +11,6 @@ namespace CommonFrontEnd.ViewModel.Institution
         public static string SplitAUD { get => SplitInstrcutionModelDeclaration.SplitAUD; set => SplitInstrcutionModelDeclaration.SplitAUD = value; }
     }
 
-    public class INSTSharedMemory : SharedMemories.SIngletonClass
-    {
-    }
-
     internal static class NeoCache
     {
         public static MarketWatch.Shared.SessionData state => MarketWatch.Shared.SessionData.GETInstance;
@@ -48,6 +44,28 @@ namespace CommonFrontEnd.ViewModel.Institution
         {
             CommonFunctions.LogMessage(logType + "|" + direction + "|" + text + "|" + Newtonsoft.Json.JsonConvert.SerializeObject(data, Settings));
         }
+    }
+
+    /// <summary>The parent instructions' scheme-wise allocations, by scheme key, that the allocation report lists.</summary>
+    internal static class ParentInstructionVM
+    {
+        public static System.Collections.Generic.Dictionary<string, Model.Institution.ParentInstructionModel> SchemeWiseParentMemory = new System.Collections.Generic.Dictionary<string, Model.Institution.ParentInstructionModel>();
+    }
+
+    /// <summary>The split instructions' scheme-wise allocations, by scheme key, that the allocation report lists.</summary>
+    internal static class SplitInstructionVM
+    {
+        public static System.Collections.Generic.Dictionary<string, Model.Institution.MainInstructionModel> SchemeWiseSplitMemory = new System.Collections.Generic.Dictionary<string, Model.Institution.MainInstructionModel>();
+    }
+
+    /// <summary>The quick split window's view model, as the split screen and the processor name it.</summary>
+    internal class QuickSplitParentInstVM : ParentQuickSplitVM
+    {
+        public static ParentQuickSplitVM _instance => _GetInstance;
+    }
+
+    internal class ParentQuickSplitViewModel : ParentQuickSplitVM
+    {
     }
 
     internal static class MySingleTon

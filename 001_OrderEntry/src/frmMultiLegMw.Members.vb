@@ -965,18 +965,12 @@ Partial Class frmMultiLegMW
     Public Shared Property SHOW_TITLE_BAR As Boolean
 
     ''' <summary>
-    ''' The multi-leg grid of the watch, under the names the main window hides and shows it by
-    ''' (LinkGrd, MultiLegUC): the host of its WPF grid, the one control the form holds.
+    ''' The multi-leg grid of the watch, under the name the main window hides it by when it is
+    ''' minimized (LinkGrd; MultiLegUC shows it again): the host of its WPF grid.
     ''' </summary>
     Friend ReadOnly Property LinkGrd As System.Windows.Forms.Integration.ElementHost
         Get
-            Return elementHostComplexOrders
-        End Get
-    End Property
-
-    Friend ReadOnly Property MultiLegUC As System.Windows.Forms.Integration.ElementHost
-        Get
-            Return elementHostComplexOrders
+            Return pnlControl
         End Get
     End Property
 

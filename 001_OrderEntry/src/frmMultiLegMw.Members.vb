@@ -336,9 +336,21 @@ Partial Class frmMultiLegMW
         Return Nothing
     End Function
 
-    Friend gFOHashTable As Object
+    ''' <summary>The scrips of the masters by exchange, token and market, under the name the watch's symbol
+    ''' search reads them by (one masters database holds the equity and F&amp;O scrips).</summary>
+    Friend ReadOnly Property gFOHashTable As Utilities.UtilitiesHelper.UtilityScript
+        Get
+            Return ScripMaster
+        End Get
+    End Property
 
-    Friend gHashTable As Hashtable = New Hashtable
+    ''' <summary>The scrips of the masters by exchange, token and market, under the name the watch's symbol
+    ''' search reads them by (one masters database holds the equity and F&amp;O scrips).</summary>
+    Friend ReadOnly Property gHashTable As Utilities.UtilitiesHelper.UtilityScript
+        Get
+            Return ScripMaster
+        End Get
+    End Property
 
     Friend gHeaderColorB As Object
 

@@ -829,4 +829,115 @@ Partial Class frmMultiLegMW_1
         ScriptSearch(CInt(pstrExchangeId), CInt(pstrMarketId))
     End Sub
 
+    ''' <summary>Whether the contracts are read from the MWS script container (else the SLB one).</summary>
+    Friend MWS_REQD As Boolean
+
+    Friend OPTML_MWS_REQD As Boolean
+
+    ''' <summary>The form's own globals and the row chosen in the watch, under the name the popup
+    ''' handlers read them by.</summary>
+    Private ReadOnly Property Maps As ChosenRow
+        Get
+            Return New ChosenRow(Me)
+        End Get
+    End Property
+
+    ''' <summary>The chosen leg (set when a leg is selected), the main window, the user and the
+    ''' form's contract and server helpers.</summary>
+    Private NotInheritable Class ChosenRow
+        Private ReadOnly mForm As frmMultiLegMW_1
+
+        Public Sub New(ByVal pForm As frmMultiLegMW_1)
+            mForm = pForm
+        End Sub
+
+        Public ReadOnly Property MktSegmentId As Integer
+            Get
+                Return mForm.gintMarketSegmentId
+            End Get
+        End Property
+
+        Public ReadOnly Property SymbolName As String
+            Get
+                Return gstrCMSymbol
+            End Get
+        End Property
+
+        Public ReadOnly Property Series As String
+            Get
+                Return gstrCMSeries
+            End Get
+        End Property
+
+        Public ReadOnly Property Symbol As String
+            Get
+                Return mForm.gstrFOSymbol
+            End Get
+        End Property
+
+        Public ReadOnly Property InstrumentName As String
+            Get
+                Return mForm.gstrFOInstrumentName
+            End Get
+        End Property
+
+        Public ReadOnly Property ExchangeName As String
+            Get
+                Return mForm.gstrFOExchange
+            End Get
+        End Property
+
+        Public ReadOnly Property MenuHandler As Object
+            Get
+                Return frmMDIMain
+            End Get
+        End Property
+
+        Public ReadOnly Property ExchangeInfo As Utilities.UtilitiesHelper.UtilityEMS
+            Get
+                Return mForm.ExchangeMaster
+            End Get
+        End Property
+
+        Public ReadOnly Property Application As String
+            Get
+                Return mForm.glbl_strApplicationName
+            End Get
+        End Property
+
+        Public ReadOnly Property User As Object
+            Get
+                Return mForm.gobjLogin
+            End Get
+        End Property
+
+        Public Function req(ByVal p1 As Object, ByVal p2 As Object, ByVal p3 As Object, ByVal p4 As Object, ByVal p5 As Object, ByVal p6 As Object, ByVal p7 As Object) As Object
+            Return mForm.GetServerData(p1, p2, p3, p4, p5, p6, p7)
+        End Function
+
+        Public ReadOnly Property MWS_REQD As Boolean
+            Get
+                Return mForm.MWS_REQD
+            End Get
+        End Property
+
+        Public ReadOnly Property OPTML_MWS_REQD As Boolean
+            Get
+                Return mForm.OPTML_MWS_REQD
+            End Get
+        End Property
+
+        Public ReadOnly Property MWSScriptContainer As Object
+            Get
+                Return mForm.mobjContFact
+            End Get
+        End Property
+
+        Public ReadOnly Property SLBScriptContainer As Object
+            Get
+                Return mForm.mobjContFact
+            End Get
+        End Property
+    End Class
+
 End Class

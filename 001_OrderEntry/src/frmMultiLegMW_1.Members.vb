@@ -258,8 +258,9 @@ Partial Class frmMultiLegMW_1
         Return Nothing
     End Function
 
-    Friend Function GetServerData(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing, Optional ByVal p4 As Object = Nothing, Optional ByVal p5 As Object = Nothing, Optional ByVal p6 As Object = Nothing, Optional ByVal p7 As Object = Nothing) As Object
-        Return Nothing
+    ''' <summary>A request to the application server: the main window's GetDataFromServer.</summary>
+    Friend Function GetServerData(ByVal pstrServlet As String, ByVal pstrParameters() As String, ByVal pstrValues() As String, ByVal pblnSecure As Boolean, ByVal pobjDelegate As [Delegate], ByVal pblnIsOrderBook As Boolean, ByVal pstrOrderNumber As String) As String
+        Return modMDI.GetDataFromServer(pstrServlet, pstrParameters, pstrValues, pblnSecure, pobjDelegate, pblnIsOrderBook, pstrOrderNumber)
     End Function
 
     Friend gfrmContract As Object
@@ -669,8 +670,9 @@ Partial Class frmMultiLegMW_1
         Return Nothing
     End Function
 
-    Friend Function SendMessage61(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing) As Object
-        Return Nothing
+    ''' <summary>The message 61 request (the fields of the rows) to the application server.</summary>
+    Friend Function SendMessage61(ByVal pstrServlet As String, ByVal pstrParameters() As String, ByVal pstrValues() As String, ByVal pblnSecure As Boolean, ByVal pobjDelegate As [Delegate], ByVal pblnIsOrderBook As Boolean, ByVal pstrOrderNumber As String) As String
+        Return modMDI.GetDataFromServer(pstrServlet, pstrParameters, pstrValues, pblnSecure, pobjDelegate, pblnIsOrderBook, pstrOrderNumber)
     End Function
 
     Friend Sub SendRequest(Optional ByVal p1 As Object = Nothing)
@@ -911,8 +913,8 @@ Partial Class frmMultiLegMW_1
             End Get
         End Property
 
-        Public Function req(ByVal p1 As Object, ByVal p2 As Object, ByVal p3 As Object, ByVal p4 As Object, ByVal p5 As Object, ByVal p6 As Object, ByVal p7 As Object) As Object
-            Return mForm.GetServerData(p1, p2, p3, p4, p5, p6, p7)
+        Public Function req(ByVal pstrServlet As String, ByVal pstrParameters() As String, ByVal pstrValues() As String, ByVal pblnSecure As Boolean, ByVal pobjDelegate As [Delegate], ByVal pblnIsOrderBook As Boolean, ByVal pstrOrderNumber As String) As String
+            Return mForm.GetServerData(pstrServlet, pstrParameters, pstrValues, pblnSecure, pobjDelegate, pblnIsOrderBook, pstrOrderNumber)
         End Function
 
         Public ReadOnly Property MWS_REQD As Boolean

@@ -23,7 +23,7 @@ Partial Public Class frmMultiLegMW_1
     Private mblnIsCopyMode As Boolean
     Private mintRowNo As Integer
 
-    Private mstrCopiedKeys As String
+    Private mstrCopiedKeys As String()
 
     Private msfrmMarketStatistics As frmMarketStatistics
     ''' <summary>

@@ -46,7 +46,7 @@ Partial Public Class frmMultiLegMW_1
         Dim nPosition As Integer
         ' While updates are blocked, nothing from the batch is added.
         If mblnPreventUpdation Then
-            MessageBox.Show(Resources.CannotAddData, STR_CONSTANT_MARKET_WATCH, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+            MessageBox.Show(My.Resources.CannotAddData, STR_CONSTANT_MARKET_WATCH, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
             Exit Sub
         End If
 
@@ -202,7 +202,7 @@ Partial Public Class frmMultiLegMW_1
         Dim nPosition As Integer
         ' While updates are blocked, nothing from the batch is added.
         If mblnPreventUpdation Then
-            MessageBox.Show(Resources.CannotAddData, STR_CONSTANT_MARKET_WATCH, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+            MessageBox.Show(My.Resources.CannotAddData, STR_CONSTANT_MARKET_WATCH, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
             Exit Sub
         End If
 

@@ -31,7 +31,11 @@ Partial Class frmNewMW
         Public Const [Integer] As String = "Integer"
     End Class
 
-    Friend DBRowState As New ArrayList
+    ''' <summary>The row state a new token is stored with: the local market watch tables' inserted
+    ''' state (1), as the other market watches store theirs.</summary>
+    Friend Enum DBRowState
+        Add = 1
+    End Enum
 
     Friend Sub DeleteScrip()
     End Sub

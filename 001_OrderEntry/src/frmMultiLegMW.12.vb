@@ -422,7 +422,7 @@ Partial Public Class frmMultiLegMW
                 Dim objSec As SecurityBase
                 Dim objNewZALVITROCharts As New frmZALVITROCharts
                 objNewZALVITROCharts.MdiParent = BaseForm
-                objSec = CType(Fields.GetScript(CInt(strToken(1)), CLng(strToken(0)), CInt(strToken(2))), SecurityBase)
+                objSec = CType(ScripMaster.GetScript(CInt(strToken(1)), CLng(strToken(0)), CInt(strToken(2))), SecurityBase)
                 objNewZALVITROCharts.Symbol = objSec.Symbol
                 objNewZALVITROCharts.ScripCode = CStr(objSec.Token)
                 objNewZALVITROCharts.Show()
@@ -535,7 +535,7 @@ Partial Public Class frmMultiLegMW
 
                                     'code added for different instrument types on Jan 28 2013
                                     intMarketId = CInt(MktEnum.GetMarketId(strTokens(1)))
-                                    Dim ExpiryDateL As Long = Fields.GetLongExpiryDateForScript(intExchangeId, CStr(strTokens(5)), CStr(intMarketId))
+                                    Dim ExpiryDateL As Long = ScripMaster.GetLongExpiryDateForScript(intExchangeId, CStr(strTokens(5)), CStr(intMarketId))
 
                                     Dim strStrikePrice As String = UtilitiesHelper.UtilityScript.GetActualStrikePrice(CStr(strTokens(6)), intMarketId)
                                     ' A blank strike is replaced by "0" so the lookup always gets

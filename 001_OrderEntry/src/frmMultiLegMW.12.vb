@@ -537,7 +537,7 @@ Partial Public Class frmMultiLegMW
                                     intMarketId = CInt(MktEnum.GetMarketId(strTokens(1)))
                                     Dim ExpiryDateL As Long = ScripMaster.GetLongExpiryDateForScript(intExchangeId, CStr(strTokens(5)), CStr(intMarketId))
 
-                                    Dim strStrikePrice As String = UtilitiesHelper.UtilityScript.GetActualStrikePrice(CStr(strTokens(6)), intMarketId)
+                                    Dim strStrikePrice As String = Utilities.UtilitiesHelper.UtilityScript.GetActualStrikePrice(CStr(strTokens(6)), intMarketId)
                                     ' A blank strike is replaced by "0" so the lookup always gets
                                     ' a value.
                                     If strStrikePrice.Trim().Length = 0 Then

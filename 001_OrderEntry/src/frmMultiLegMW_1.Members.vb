@@ -321,7 +321,12 @@ Partial Class frmMultiLegMW_1
 
     Friend Shared gobjExchangeToDisplayExchange As Object
 
-    Friend gobjLogin As Object
+    ''' <summary>The login of the session.</summary>
+    Friend ReadOnly Property gobjLogin As Utilities.UtilitiesHelper.UtilityLoginDetails
+        Get
+            Return modMDI.gobjUtilityLoginDetails
+        End Get
+    End Property
 
     Friend gobjLoginDetails As Object
 
@@ -907,7 +912,7 @@ Partial Class frmMultiLegMW_1
             End Get
         End Property
 
-        Public ReadOnly Property User As Object
+        Public ReadOnly Property User As Utilities.UtilitiesHelper.UtilityLoginDetails
             Get
                 Return mForm.gobjLogin
             End Get

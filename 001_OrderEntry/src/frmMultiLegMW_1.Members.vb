@@ -521,7 +521,12 @@ Partial Class frmMultiLegMW_1
 
     Friend WithEvents mnuHeader As New GUI.cmpTextbox
 
-    Friend mobjContFact As Object
+    ''' <summary>The contracts of the masters, under the name the chosen leg's details read them by.</summary>
+    Friend ReadOnly Property mobjContFact As Utilities.UtilitiesHelper.UtilityScript
+        Get
+            Return ScripMaster
+        End Get
+    End Property
 
     Friend mobjCurrentlySelected As Object
 
@@ -934,13 +939,13 @@ Partial Class frmMultiLegMW_1
             End Get
         End Property
 
-        Public ReadOnly Property MWSScriptContainer As Object
+        Public ReadOnly Property MWSScriptContainer As Utilities.UtilitiesHelper.UtilityScript
             Get
                 Return mForm.mobjContFact
             End Get
         End Property
 
-        Public ReadOnly Property SLBScriptContainer As Object
+        Public ReadOnly Property SLBScriptContainer As Utilities.UtilitiesHelper.UtilityScript
             Get
                 Return mForm.mobjContFact
             End Get

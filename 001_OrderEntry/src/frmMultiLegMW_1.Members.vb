@@ -503,7 +503,12 @@ Partial Class frmMultiLegMW_1
 
     Friend Const MESSAGE_UPDATING_DATA As String = "MESSAGE_UPDATING_DATA"
 
-    Friend mExchangeReader As Object
+    ''' <summary>The exchange names and ids, under the name the chosen leg's details read them by.</summary>
+    Friend ReadOnly Property mExchangeReader As Utilities.UtilitiesHelper.UtilityEMS
+        Get
+            Return ExchangeMaster
+        End Get
+    End Property
 
     Friend midMultiLegMW As Object
 

@@ -267,7 +267,12 @@ Partial Class frmMultiLegMW_1
 
     Friend gfrmFormMultiLegMW As Object
 
-    Friend gfrmMDI As Object
+    ''' <summary>The main window, under the name the popup's order and settings items call it by.</summary>
+    Friend ReadOnly Property gfrmMDI As frmMDI
+        Get
+            Return gfrmMDIMain
+        End Get
+    End Property
 
     Friend gfrmMDIParent As Object
 

@@ -349,7 +349,12 @@ Partial Class frmMultiLegMW_1
 
     Friend gobjWSHandlerBackup As Object
 
-    Friend gScriptSearchControls As Object
+    ''' <summary>The exchange and market ids of the names the script search shows.</summary>
+    Friend ReadOnly Property gScriptSearchControls As Utilities.UtilitiesHelper.UtilityEMS
+        Get
+            Return ExchangeMaster
+        End Get
+    End Property
 
     Friend gsqlconn As Object
 

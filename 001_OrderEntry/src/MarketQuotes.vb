@@ -8,7 +8,7 @@ Public Class MarketQuotes
 
     Private Shared Function Quote(ByVal plngToken As Long) As BroadcastReceiver.ScripDetails
         Dim lobjQuote As BroadcastReceiver.ScripDetails = Nothing
-        BroadcastReceiver.BroadcastMasterMemory.objScripDetailsConDict.TryGetValue(CInt(plngToken), lobjQuote)
+        BroadcastMaster.BroadcastMasterMemory.objScripDetailsConDict.TryGetValue(CInt(plngToken), lobjQuote)
         Return lobjQuote
     End Function
 

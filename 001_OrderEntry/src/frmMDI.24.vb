@@ -289,7 +289,7 @@ Partial Public Class frmMDI
         blnPL = False : blnSameMonth = False
         blnStopQty = False : blnStopPrice = False
         strCurrentKey = GetCurrentKeys(Nothing, intDate, blnSell, blnBuy, blnPL, blnSameMonth, blnStopQty, blnStopPrice, False)
-        larrKeys = GetCurrentlySelectedScript(strCurrentKey, 0, 0, False, ExchangeDetails.DefaultExchange, True, False, False, False, False, False, False)
+        larrKeys = GetCurrentlySelectedScript(strCurrentKey, 0, 0, False, gstrDefaultExchange, True, False, False, False, False, False, False)
 
         If mdictFormNameToFormInstance IsNot Nothing AndAlso mdictFormNameToFormInstance.ContainsKey(ManualQuoteEntry) Then
             lfrmQuoteOrder = mdictFormNameToFormInstance(ManualQuoteEntry)

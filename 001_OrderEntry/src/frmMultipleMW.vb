@@ -20,9 +20,9 @@ Public Class frmMultipleMW
     Public Sub FillMarketWatchCombo()
         Dim intCount As Integer
         cmbMarketWatch.Items.Clear()
-        For Each objMw As ZALRORO.LocalMarketWatch.MarketWatch In modGlobal.DefaultMarketWatchInfo
+        For Each objMw As ZALRORO.LocalMarketWatch.MarketWatch In Global.큕.Globals.gcolMarketWatch
             intCount += 1
-            If intCount <= modGlobal.TotalMarketWatches AndAlso CDbl(objMw.Type) = 1 Then
+            If intCount <= Global.큕.Globals.gintMarketWatchCount AndAlso CDbl(objMw.Type) = 1 Then
                 cmbMarketWatch.Items.Add(New ComboBoxItem(CStr(objMw.Id), objMw.Name))
             End If
         Next

@@ -310,6 +310,11 @@ Partial Public Class InheritedVirtualListfast
         End If
     End Sub
 
+    ''' <summary>Drops the cached list items and starts the cache window again at the top.</summary>
+    Public Sub ClearCachedInfo()
+        InitializeCache()
+    End Sub
+
     Private Sub ParentFormClosed(ByVal pobjSender As System.Object, ByVal pobjEA As System.EventArgs)
     End Sub
 

@@ -858,7 +858,7 @@ Module modMDI
     ''' <summary>Checks if the servlet is servletInSecureList</summary>
     ''' <param name="pstrServlet"></param>
     ''' ------------------------------------------------------------------------- 
-    Private Function IsServletInSecureList(ByVal pstrServlet As String) As Boolean
+    Friend Function IsServletInSecureList(ByVal pstrServlet As String) As Boolean
         Try
 
             Return False

@@ -125,10 +125,10 @@ Partial Module 퀭
             쿾큭 = UserSettings.GetValueFromKey(퀎큸, UserSettings.MBPBuyBackGroundColor, Constants.General.MBPBUYBackGroundColor)
             퀔큕 = UserSettings.GetValueFromKey(퀎큸, UserSettings.MBPSellBackGroundColor, Constants.General.MBPSELLBackGroundColor)
 
-            큕(UserSettings.GetValueFromKey(퀎큸, UserSettings.ConsolidatedMBPBSEBackColor, Constants.General.ConsolidatedMBPBSEBackColor))
-            퀫(UserSettings.GetValueFromKey(퀎큸, UserSettings.ConsolidatedMBPNSEBackColor, Constants.General.ConsolidatedMBPNSEBackColor))
-            퀘(UserSettings.GetValueFromKey(퀎큸, UserSettings.ConsolidatedMBPBSEForeColor, Constants.General.ConsolidatedMBPBSEForeColor))
-            퀈(UserSettings.GetValueFromKey(퀎큸, UserSettings.ConsolidatedMBPNSEForeColor, Constants.General.ConsolidatedMBPNSEForeColor))
+            Globals.ZALVITROBackColor = UserSettings.GetValueFromKey(퀎큸, UserSettings.ConsolidatedMBPBSEBackColor, Constants.General.ConsolidatedMBPBSEBackColor)
+            Globals.NSEBackColor = UserSettings.GetValueFromKey(퀎큸, UserSettings.ConsolidatedMBPNSEBackColor, Constants.General.ConsolidatedMBPNSEBackColor)
+            Globals.ZALVITROForeColor = UserSettings.GetValueFromKey(퀎큸, UserSettings.ConsolidatedMBPBSEForeColor, Constants.General.ConsolidatedMBPBSEForeColor)
+            Globals.NSEForeColor = UserSettings.GetValueFromKey(퀎큸, UserSettings.ConsolidatedMBPNSEForeColor, Constants.General.ConsolidatedMBPNSEForeColor)
 
             '****************** MBP **************
 

@@ -299,7 +299,7 @@ Partial Module 퀭
 
             쿾퀞 = CS.CombinedMBP
             쿾쿿 = CS.CombinedMBP
-            퀎퀱 = 퀷()
+            퀎퀱 = GetNewDataForStocksObject()
             ' 퀔큖 is copied to both DataForStocks and 쿾퀄 so all request paths agree on the secure
             ' setting.
             If 퀔큖 = True Then
@@ -467,9 +467,9 @@ Partial Module 퀭
                 HttpHelper.ProxyUserPassword = 쿾퀄.PROXYPASSWORD
             End If
         End If
-        ' The protocol depends only on 퀂(URL) and 퀔큖. The secure argument is overwritten here, so
+        ' The protocol depends only on IsServletInSecureList(URL) and 퀔큖. The secure argument is overwritten here, so
         ' the value a caller passes has no effect.
-        secure = 퀂(URL)
+        secure = IsServletInSecureList(URL)
         If secure OrElse 퀔큖 = True Then
             HttpHelper.Protocol = a.fn.큓큣()
         Else
@@ -543,7 +543,7 @@ Partial Module 퀭
                 HttpHelper.ProxyUserPassword = 쿾퀄.PROXYPASSWORD
             End If
         End If
-        secure = 퀂(URL)
+        secure = IsServletInSecureList(URL)
         If secure OrElse 퀔큖 = True Then
             HttpHelper.Protocol = a.fn.큓큣()
         Else
@@ -610,7 +610,7 @@ Partial Module 퀭
             퀎퀻.ProxyUserId = 쿾퀄.PROXYUSER
             퀎퀻.ProxyUserPassword = 쿾퀄.PROXYPASSWORD
         End If
-        secure = 퀂(URL)
+        secure = IsServletInSecureList(URL)
         If secure OrElse 퀔큖 = True Then
             퀎퀻.Protocol = a.fn.큓큣()
         Else
@@ -663,7 +663,7 @@ Partial Module 퀭
                 HttpHelper.ProxyUserPassword = 쿾퀄.PROXYPASSWORD
             End If
         End If
-        secure = 퀂(URL)
+        secure = IsServletInSecureList(URL)
         If secure OrElse 퀔큖 = True Then
             HttpHelper.Protocol = a.fn.큓큣()
         Else
@@ -709,7 +709,7 @@ Partial Module 퀭
         Dim Lo_DataForStocks As DataForStocks.GetDataForStocks
         If href.Trim.Length > 0 Then
 
-            Lo_DataForStocks = 퀷()
+            Lo_DataForStocks = GetNewDataForStocksObject()
             ParamsArrayList.Add(a.fn.퀈퀢())
             ValuesArrayList.Add(a.fn.퀈퀊())
             ParamsArrayList.Add(a.fn.큞큌())

@@ -177,10 +177,15 @@ Public Class Order
     ''' record (0, no message, row count), the column names, three empty header records, then the row.
     ''' </summary>
     Public Function GetPreEditOrderUsingOrderId(ByRef pobjConnection As SqlConnection, ByVal plngOrderId As Long) As String
+        Return PreEditRecord(pobjConnection, TABLE_ORDERS, OrderBean.f_Id, plngOrderId)
+    End Function
+
+    ''' <summary>The row of a local table with the given id, in the layout of GetPreEditOrderUsingOrderId.</summary>
+    Friend Shared Function PreEditRecord(ByRef pobjConnection As SqlConnection, ByVal pstrTable As String, ByVal pstrIdColumn As String, ByVal plngId As Long) As String
         Dim objTable As New DataTable
         Using objCommand As SqlCommand = pobjConnection.CreateCommand
-            objCommand.CommandText = "SELECT * FROM " & TABLE_ORDERS & " WHERE " & OrderBean.f_Id & " = @Id"
-            objCommand.Parameters.AddWithValue("@Id", plngOrderId)
+            objCommand.CommandText = "SELECT * FROM " & pstrTable & " WHERE " & pstrIdColumn & " = @Id"
+            objCommand.Parameters.AddWithValue("@Id", plngId)
             Using objAdapter As New SqlDataAdapter(objCommand)
                 objAdapter.Fill(objTable)
             End Using
@@ -191,6 +196,23 @@ Public Class Order
             lstrRecords.Add(String.Join("|", objRow.ItemArray.Select(Function(v) Convert.ToString(v))))
         Next
         Return String.Join("~", lstrRecords)
+    End Function
+End Class
+
+''' <summary>The trades of the day as the local database sees them.</summary>
+Public Class Trade
+    ''' <summary>The folder of the user's local databases; the main window sets it before each write.</summary>
+    Public Shared mstrAppPath As String = System.Windows.Forms.Application.StartupPath
+
+    ''' <summary>Opens the user's transaction database when the connection is not there yet; with pblnCheckTable also says whether the trades table exists.</summary>
+    Public Shared Function OpenTable(ByRef pobjConnection As SqlConnection, ByVal plngUserIdForConnection As Long, Optional ByVal pblnCheckTable As Boolean = False) As Boolean
+        Return Order.OpenTable(pobjConnection, plngUserIdForConnection, mstrAppPath) AndAlso
+            (Not pblnCheckTable OrElse LocalDbUtilitySQL.DoesTableExist(TABLE_TRADES, pobjConnection))
+    End Function
+
+    ''' <summary>One trade of the local trades table, in the layout of the server's list replies.</summary>
+    Public Function GetPreEditTradeUsingTradeId(ByRef pobjConnection As SqlConnection, ByVal plngTradeId As Long) As String
+        Return Order.PreEditRecord(pobjConnection, TABLE_TRADES, TradeBean.f_Id, plngTradeId)
     End Function
 End Class
 End Namespace

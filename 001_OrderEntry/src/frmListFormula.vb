@@ -141,7 +141,7 @@ Public Class frmListFormula
                     ' Field (0,0) is a status code: above zero means an error whose text is in
                     ' field (0,1). A non-numeric status throws and is only logged.
                     If CInt(objRecord.getField(0, 0)) > 0 Then
-                        MyMessage.Show(Me, objRecord.getField(0, 1), AppName, Text, MessageBoxIcon.Information)
+                        MyMessage.Show(objRecord.getField(0, 1), AppName, Text, CustomDialogIcons.Information)
                     Else
                         ctlInheritedList.SetMessage(objRecord)
                         FillDictionaryData(objRecord)

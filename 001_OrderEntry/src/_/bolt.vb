@@ -271,7 +271,7 @@ Partial Module 퀭
     Public Function 큙() As Boolean
         ' .Result blocks the caller until kh finishes, and any exception from it arrives wrapped
         ' in an AggregateException.
-        Return Task(Of Boolean).Factory.StartNew(AddressOf eu.큋큩.kh).Result
+        Return Task(Of Boolean).Factory.StartNew(AddressOf New eu().SaveUserSettings).Result
     End Function
     ''' <summary>
     ''' Expects 쿾큯 to be set and 퀎큸 opened by the caller, since neither is checked here.

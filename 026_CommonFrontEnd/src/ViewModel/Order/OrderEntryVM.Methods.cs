@@ -50,12 +50,12 @@ namespace CommonFrontEnd.ViewModel.Order
         public void BuySellWindow(object side) => BuySellBrdcast(side);
 
         /// <summary>Sets the side from the scrip the market watch row hands over and fills its scrip.</summary>
-        public void update_data(ViewModel.Touchline.MarketWatchVM.TlineListData row)
+        public void update_data(CommonFrontEnd.Model.MarketWatchModel row)
         {
             if (row == null) return;
             BuySellInd = TransactionTypeStrAddBms;
-            if (row.ScripCode0 > 0)
-                ScripSelectedCode = row.ScripCode0;
+            if (row.Scriptcode0 > 0)
+                ScripSelectedCode = row.Scriptcode0;
         }
 
         /// <summary>Selects the scrip last chosen on any order screen.</summary>

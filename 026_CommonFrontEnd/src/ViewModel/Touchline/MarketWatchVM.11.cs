@@ -124,7 +124,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
                 // "09:05:03".
                 cScripDetails.LastTradeTime = string.Format("{0}:{1}:{2}", Br.LTP_HH_s.ToString("D2"), Br.LTP_MM_s.ToString("D2"), Br.LTP_SS_s.ToString("D2"));
                 cScripDetails.Unit_c = Br.Unit_c;
-                cScripDetails.BlockDeal_c = Convert.ToString(Br.BlockDeal_c);
+                cScripDetails.BlockDeal_c = Br.BlockDeal_c;
                 cScripDetails.ChangePercentage = Br.ChangePercentage;
                 cScripDetails.ChangeVal = Br.ChangeValue;
                 cScripDetails.lifetimeLow = Br.lifetimeLow;
@@ -136,7 +136,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
 
                 // Scrips flagged as block deals are recorded in the shared block-deal list every
                 // time such a broadcast is mapped.
-                if (cScripDetails.BlockDeal_c == "1") // block deal        
+                if (cScripDetails.BlockDeal_c == '1') // block deal        
                 CommonFunctions.UpdateBlockDealScrip(Br.ScripCode_l); // add scrip in blockdeal scrip list                  
 
                 return cScripDetails;

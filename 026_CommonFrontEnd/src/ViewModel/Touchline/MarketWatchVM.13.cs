@@ -53,11 +53,11 @@ namespace CommonFrontEnd.ViewModel.Touchline
                 // The percent change is only used for its sign, rounded to two places. The shown
                 // value is the absolute difference scaled by DecimalPnt: LTP 10250, previous close
                 // 10000 and DecimalPnt 2 give +2.50.
-                if (Math.Round((((BroadcastMasterMemory.objScripDetailsConDict[token].LastTradeRate_l) - (BroadcastMasterMemory.objScripDetailsConDict[token].PrevClosePrice_l)) * 100) / (BroadcastMasterMemory.objScripDetailsConDict[token].PrevClosePrice_l), 2) >= 0)
+                if (Math.Round((double)(((BroadcastMasterMemory.objScripDetailsConDict[token].LastTradeRate_l) - (BroadcastMasterMemory.objScripDetailsConDict[token].PrevClosePrice_l)) * 100) / (BroadcastMasterMemory.objScripDetailsConDict[token].PrevClosePrice_l), 2) >= 0)
                 {
                     return String.Format(Resource.SetProductDiffGreen, Resource.Plus, Math.Round(((BroadcastMasterMemory.objScripDetailsConDict[token].LastTradeRate_l) - (BroadcastMasterMemory.objScripDetailsConDict[token].PrevClosePrice_l)) / Math.Pow(10, DecimalPnt), 2).ToString(Resource.DecimalFormat));
                 }
-                else if (Math.Round((((BroadcastMasterMemory.objScripDetailsConDict[token].IndicativeEqPrice_l) - (BroadcastMasterMemory.objScripDetailsConDict[token].PrevClosePrice_l)) * 100) / (BroadcastMasterMemory.objScripDetailsConDict[token].PrevClosePrice_l), 2) >= 0)
+                else if (Math.Round((double)(((BroadcastMasterMemory.objScripDetailsConDict[token].IndicativeEqPrice_l) - (BroadcastMasterMemory.objScripDetailsConDict[token].PrevClosePrice_l)) * 100) / (BroadcastMasterMemory.objScripDetailsConDict[token].PrevClosePrice_l), 2) >= 0)
                 {
                     return String.Format(Resource.SetProductDiffGreen, Resource.Plus, Math.Round(((BroadcastMasterMemory.objScripDetailsConDict[token].LastTradeRate_l) - (BroadcastMasterMemory.objScripDetailsConDict[token].PrevClosePrice_l)) / Math.Pow(10, DecimalPnt), 2).ToString(Resource.DecimalFormat));
                 }
@@ -68,7 +68,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
             }
             else if ((BroadcastMasterMemory.objScripDetailsConDict[token].PrevClosePrice_l != 0) && (BroadcastMasterMemory.objScripDetailsConDict[token].IndicativeEqPrice_l != 0))
             {
-                if (Math.Round((((BroadcastMasterMemory.objScripDetailsConDict[token].IndicativeEqPrice_l) - (BroadcastMasterMemory.objScripDetailsConDict[token].PrevClosePrice_l)) * 100) / (BroadcastMasterMemory.objScripDetailsConDict[token].PrevClosePrice_l), 2) >= 0)
+                if (Math.Round((double)(((BroadcastMasterMemory.objScripDetailsConDict[token].IndicativeEqPrice_l) - (BroadcastMasterMemory.objScripDetailsConDict[token].PrevClosePrice_l)) * 100) / (BroadcastMasterMemory.objScripDetailsConDict[token].PrevClosePrice_l), 2) >= 0)
                 {
                     return String.Format(Resource.SetProductDiffGreen, Resource.Plus, Math.Round(((BroadcastMasterMemory.objScripDetailsConDict[token].IndicativeEqPrice_l) - (BroadcastMasterMemory.objScripDetailsConDict[token].PrevClosePrice_l)) / Math.Pow(10, DecimalPnt), 2).ToString(Resource.DecimalFormat));
                 }

@@ -736,9 +736,9 @@ namespace CommonFrontEnd.ViewModel.Touchline
                                     if (objMktCapitalisation.PrevClosePrice == 0)
                                         objMktCapitalisation.PerChange = 0.0;
                                     else if (objMktCapitalisation.PrevClosePrice > 0 && objMktCapitalisation.LastTradeRate > 0)
-                                        objMktCapitalisation.PerChange = Math.Round(((objMktCapitalisation.LastTradeRate - objMktCapitalisation.PrevClosePrice) * 100) / objMktCapitalisation.PrevClosePrice, 2);
+                                        objMktCapitalisation.PerChange = Math.Round((double)((objMktCapitalisation.LastTradeRate - objMktCapitalisation.PrevClosePrice) * 100) / objMktCapitalisation.PrevClosePrice, 2);
                                     else if (objMktCapitalisation.PrevClosePrice > 0 && objMktCapitalisation.IndicativeEqPrice > 0)
-                                        objMktCapitalisation.PerChange = Math.Round(((objMktCapitalisation.IndicativeEqPrice - objMktCapitalisation.PrevClosePrice) * 100) / objMktCapitalisation.PrevClosePrice, 2);
+                                        objMktCapitalisation.PerChange = Math.Round((double)((objMktCapitalisation.IndicativeEqPrice - objMktCapitalisation.PrevClosePrice) * 100) / objMktCapitalisation.PrevClosePrice, 2);
                                     else
                                         objMktCapitalisation.PerChange = 0.0;
 

@@ -92,7 +92,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
         {
             try
             {
-                DataGrid DataGrdMarketWatch = null;
+                DataGrid DataGrdMarketWatch = objVM?.MWdatagrid;
 	            // As per column name with changed width set
                 // as per profile name selection correct data reader fro database
                 // apply columns name visiblity one by one

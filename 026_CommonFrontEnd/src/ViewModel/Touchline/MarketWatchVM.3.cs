@@ -49,7 +49,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
             {
                 ColumnProfilingVM.FetchColumnsFromMemory(strProfileName, Constants._strColumnScreenName);
 
-                DataGrid mdagrdTouchline = null;
+                DataGrid mdagrdTouchline = MWdatagrid;
 
                 ObservableCollection<DataGridColumn> dataGridColumns = mdagrdTouchline.Columns;
                 ObservableCollection<ColumnModel> strScreenFields = new ObservableCollection<ColumnModel>();

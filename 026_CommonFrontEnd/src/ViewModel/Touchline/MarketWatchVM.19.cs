@@ -7,54 +7,54 @@ namespace CommonFrontEnd.ViewModel.Touchline
 
     public partial class MarketWatchVM : INotifyPropertyChanged
     {
-        private void OnCommand01(object a) => 슻(a);
+        private void OnCommand01(object a) => ShowHideToolbar(a);
 
-        private void OnCommand02(object a) => 싉(a);
+        private void OnCommand02(object a) => ApplyDefaultFontStyle(a);
 
         /// <summary>
         /// Commands 03 and 04 share one action with argument 0, and command 05 uses argument 1.
         /// </summary>
-        private void OnCommand03(object a) => this.신(0);
+        private void OnCommand03(object a) => this.OpenProfileSettings(0);
 
-        private void OnCommand04(object a) => this.신(0);
+        private void OnCommand04(object a) => this.OpenProfileSettings(0);
 
         private void OnExportToText(object a) => exportToText();
 
-        private void OnCommand05(object a) => this.신(1);
+        private void OnCommand05(object a) => this.OpenProfileSettings(1);
 
         private void OnExecuteMyCommand(object a) => ExecuteMyCommand();
 
-        private void OnCommand06(object a) => this.슥();
+        private void OnCommand06(object a) => this.MarketMoverSettings();
 
-        private void OnCommand07(object a) => this.슥(a);
+        private void OnCommand07(object a) => this.OpenTouchLineShortcutWatch(a);
 
-        private void OnCommand08(object a) => 쌄();
+        private void OnCommand08(object a) => _ChangeGridLines();
 
-        private void OnCommand09(object a) => 싟();
+        private void OnCommand09(object a) => TabsClosing();
 
         private void OnInsertBlankRow(object a) => Insert_Blank_row(b.wn.슱());
 
-        private void OnCommand10(object a) => 싁(a);
+        private void OnCommand10(object a) => _FocusMainWindow(a);
 
-        private void OnCommand11(object a) => this.싎(a);
+        private void OnCommand11(object a) => this._DragStart(a);
 
-        private void OnCommand12(object a) => 싰(a);
+        private void OnCommand12(object a) => _DropScrip(a);
 
-        private void OnCommand13(object a) => this.쌋();
+        private void OnCommand13(object a) => this.ScrollToLastItem();
 
-        private void OnCommand14(object a) => this.쌢();
+        private void OnCommand14(object a) => this.ScrollToFirstItem();
 
-        private void OnCommand15(object a) => 싡(a);
+        private void OnCommand15(object a) => ShowMarketPicture(a);
 
         private void OnDeleteScripsRow(object a) => Delete_Scrips_row();
 
         private void OnSubmenuSelectionCommand(object a) => OnSubmenuSelection(a);
 
-        private void OnCommand16(object a) => 싴();
+        private void OnCommand16(object a) => _OpenScripInsert();
 
-        private void OnCommand17(object a) => 싴();
+        private void OnCommand17(object a) => _OpenScripInsert();
 
-        private void OnCommand18(object a) => 싰();
+        private void OnCommand18(object a) => GetAddSubMenuProfiles();
 
         private void OnDeleteTabItems(object a) => this.DeleteTabItems_Click(a);
 
@@ -98,9 +98,9 @@ namespace CommonFrontEnd.ViewModel.Touchline
             FilterVisibility = b.wn.쌢싊();
         }
 
-        private void OnCommand19(object a) => 슭();
+        private void OnCommand19(object a) => OpenScripInfo();
 
-        private void OnCommand20(object a) => 싡();
+        private void OnCommand20(object a) => btnCPSave();
 
         private void OnSaveProfileSelection(object a) => OnClickOfSaveProfileSelection(a);
 

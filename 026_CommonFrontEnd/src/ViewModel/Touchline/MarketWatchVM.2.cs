@@ -97,7 +97,8 @@ namespace CommonFrontEnd.ViewModel.Touchline
             CookTouchLineData(pstrResult);
             // Colours are reloaded each time this event fires. The handler is never removed here,
             // so the event keeps this instance alive.
-            global::슥.싄.싫쌋 += new Action(this.LoadTouchlineColors);
+            // The colours are those of the touchline colour settings, so a change to any of them is the event.
+            Profiling.TouchlineColorVariable.GetInstance.PropertyChanged += (sender, e) => LoadTouchlineColors();
             searchString = b.wn.슱();
             searchStringCnt = 0;
             싈슳 = new System.Timers.Timer();
@@ -132,7 +133,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
 
             LegCount = legCount;
             CookTouchLineData(pstrResult, legCount, legNames);
-            global::슥.싄.싫쌋 += new Action(this.LoadTouchlineColors);
+            Profiling.TouchlineColorVariable.GetInstance.PropertyChanged += (sender, e) => LoadTouchlineColors();
             searchString = b.wn.슱();
             searchStringCnt = 0;
             싈슳 = new System.Timers.Timer();

@@ -4,7 +4,7 @@ namespace CommonFrontEnd.SharedMemories
     /// One row links an index to one constituent scrip and its share count; an index with many
     /// constituents needs many rows.
     /// </summary>
-    public class ScripMasterSybas
+    public partial class ScripMasterSybas
     {
         /// <summary>
         /// Fields start at zero or an empty string, so unset members are never null unless a caller

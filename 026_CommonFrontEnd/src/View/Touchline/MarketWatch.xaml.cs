@@ -32,6 +32,11 @@ namespace CommonFrontEnd.View.Touchline
             MessageControlServiceProvider.GetInstance().Touchline = e => Dispatcher.Invoke(() => AddRowToMW(e.MessageString));
         }
 
+        /// <summary>The front end's own touchline: the watch the settings name, with no connection of a host.</summary>
+        public MarketWatch() : this(null, null)
+        {
+        }
+
         /// <summary>A saved market watch (its id) opened with the scrips to add.</summary>
         public MarketWatch(string header, UtilityConnParameters connParams, int mwId, string[] scrips) : this(header, connParams)
         {

@@ -45,8 +45,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
     public static class CommonAppImgConstants
     {
         // MarketWatchVM
-        // A scrip added to the watch goes in as a found scrip does (updateMarketWatchList).
-        public const string TouchlineConstantUpdateScripAdd = FrontEndConstants.FindScrip;
+        public const string TouchlineConstantUpdateScripAdd = "Touchline constant update scrip add";
         public const string MW_ScripCode = "MW_ScripCode";
         public const string MW_TradeSymbol = "MW_TradeSymbol";
         public const string MW_Lotsize = "MW_Lotsize";

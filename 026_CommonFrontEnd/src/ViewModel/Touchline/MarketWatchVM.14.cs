@@ -362,6 +362,13 @@ namespace CommonFrontEnd.ViewModel.Touchline
                     MarketWatchData.Insert(currentIndex, scriptId);
                     marketWatchIdx = currentIndex;
                 }
+                else if (param is MarketWatchModel)
+                {
+                    // A scrip added from the insert window or a server reply, or an empty row,
+                    // goes last: its callers give it the row count as its Index.
+                    MarketWatchData.Add((MarketWatchModel)param);
+                    marketWatchIdx = MarketWatchData.Count - 1;
+                }
 
                 DataGrid _dataGrid = null;
                 _dataGrid = MWdatagrid;

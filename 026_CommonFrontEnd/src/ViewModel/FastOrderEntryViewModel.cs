@@ -19,7 +19,6 @@ using CommonFrontEnd.View.Order;
 
 namespace CommonFrontEnd.ViewModel
 {
-    using Order = CommonFrontEnd.Common.Enumerations.Order;
     // The login session (MarketWatch.Shared.SessionData) read under another name.
     using NormalOEVM = MarketWatch.Shared.SessionData;
     using Limit = CommonFrontEnd.SharedMemories.Limit;
@@ -37,7 +36,7 @@ namespace CommonFrontEnd.ViewModel
         private string _scripCodeTyped = string.Empty;
         public string _validateReply = string.Empty;
         public string _validateReplyType = string.Empty;
-        public string _buySellFlag = Order.BuySellFlag.B.ToString();
+        public string _buySellFlag = Enumerations.Order.BuySellFlag.B.ToString();
         public string ScripCodeStartNmber = string.Empty;
         private System.Timers.Timer display5Lthread;
 
@@ -541,7 +540,7 @@ namespace CommonFrontEnd.ViewModel
             set { _btnBuySellEnable = value; NotifyPropertyChanged(b.wn.싻싏()); }
         }
 
-        string _txtBuyorSellBtn = Order.BuySellTxt.Buy.ToString();
+        string _txtBuyorSellBtn = Enumerations.Order.BuySellTxt.Buy.ToString();
         public string TxtBuyorSellBtn
         {
             get { return _txtBuyorSellBtn; }
@@ -731,15 +730,15 @@ namespace CommonFrontEnd.ViewModel
             switch (param.ToString().ToUpper())
             {
                 case "BUY":
-                    TxtBuyorSellBtn = Order.BuySellTxt.Sell.ToString();
+                    TxtBuyorSellBtn = Enumerations.Order.BuySellTxt.Sell.ToString();
                     FastWindowColour = b.wn.싪슧();
-                    _buySellFlag = Order.BuySellFlag.S.ToString();
+                    _buySellFlag = Enumerations.Order.BuySellFlag.S.ToString();
                     break;
                 case "SELL":
                 default:
-                    TxtBuyorSellBtn = Order.BuySellTxt.Buy.ToString();
+                    TxtBuyorSellBtn = Enumerations.Order.BuySellTxt.Buy.ToString();
                     FastWindowColour = b.wn.싪쌘();
-                    _buySellFlag = Order.BuySellFlag.B.ToString();
+                    _buySellFlag = Enumerations.Order.BuySellFlag.B.ToString();
                     break;
             }
 
@@ -761,9 +760,9 @@ namespace CommonFrontEnd.ViewModel
             Global.UtilityOrderDetails.GETInstance.CurrentOrderEntry = Global.UtilityOrderDetails.GETInstance.DefaultOrderEntry;
 
             if (cOEData.GetInstance.BuyChecked)
-                MainWindowVM.GetInstance.OrderEntryBuyWindow_Click(Order.BuySellTxt.Buy.ToString());
+                MainWindowVM.GetInstance.OrderEntryBuyWindow_Click(Enumerations.Order.BuySellTxt.Buy.ToString());
             else if (cOEData.GetInstance.SellChecked)
-                MainWindowVM.OrderEntrySellWindow_Click(Order.BuySellTxt.Sell.ToString());
+                MainWindowVM.OrderEntrySellWindow_Click(Enumerations.Order.BuySellTxt.Sell.ToString());
 
             FastExitCommand();
         }
@@ -1041,11 +1040,11 @@ namespace CommonFrontEnd.ViewModel
             RetTypeSelected = MainWindowVM.parserOS.GetSetting(b.wn.싻싕(), b.wn.싻싅());
 
             if (RetTypeSelected == null)
-                RetTypeSelected = Order.RetType.EOD.ToString();
+                RetTypeSelected = Enumerations.Order.RetType.EOD.ToString();
 
-            RetType.Add(Order.RetType.EOS.ToString());
-            RetType.Add(Order.RetType.EOD.ToString());
-            RetType.Add(Order.RetType.IOC.ToString());
+            RetType.Add(Enumerations.Order.RetType.EOS.ToString());
+            RetType.Add(Enumerations.Order.RetType.EOD.ToString());
+            RetType.Add(Enumerations.Order.RetType.IOC.ToString());
             if (RetType.Count > 0)
             {
                 if (string.IsNullOrEmpty(DefaultRetention))
@@ -1205,7 +1204,7 @@ namespace CommonFrontEnd.ViewModel
             switch (segmentNo)
             {
                 case 1:
-                    segment = Order.shortScripSegment.EQX.ToString();
+                    segment = Enumerations.Order.shortScripSegment.EQX.ToString();
                     // The g_Limit slot depends on the segment: slot 0 for segments 1 and 2, slot 2
                     // for currency, and slot 3 for commodity and segment 5. Segment 7 shows no
                     // trader limit.
@@ -1214,7 +1213,7 @@ namespace CommonFrontEnd.ViewModel
                     scripDetails = CPCode + separator + MasterSharedMemory.objScripMasterDictAll[FOESelectedScripCode].GroupName;
                     break;
                 case 2:
-                    segment = Order.shortScripSegment.EDX.ToString();
+                    segment = Enumerations.Order.shortScripSegment.EDX.ToString();
                     if (Limit.g_Limit != null && Limit.g_Limit.Length != 0)
                         traderLimit = CommonFunctions.FOE_GetTraderLimit(Limit.g_Limit[0], traderLimit, true);
                     string derivativeExpiry = MasterSharedMemory.objScripMasterDictAll[FOESelectedScripCode].ExpiryDate;
@@ -1230,7 +1229,7 @@ namespace CommonFrontEnd.ViewModel
                     scripDetails = CPCode + separator + derivativeExpiryDate + underlying;
                     break;
                 case 3:
-                    segment = Order.shortScripSegment.CDX.ToString();
+                    segment = Enumerations.Order.shortScripSegment.CDX.ToString();
                     if (Limit.g_Limit != null && Limit.g_Limit.Length != 0)
                         traderLimit = CommonFunctions.FOE_GetTraderLimit(Limit.g_Limit[2], traderLimit, true);
                     string currencyExpiry = MasterSharedMemory.objScripMasterDictAll[FOESelectedScripCode].ExpiryDate;
@@ -1243,7 +1242,7 @@ namespace CommonFrontEnd.ViewModel
                     scripDetails = CPCode + separator + currencyExpiryDate + underlying;
                     break;
                 case 4:
-                    segment = Order.shortScripSegment.COM.ToString();
+                    segment = Enumerations.Order.shortScripSegment.COM.ToString();
                     if (Limit.g_Limit != null && Limit.g_Limit.Length != 0)
                         traderLimit = CommonFunctions.FOE_GetTraderLimit(Limit.g_Limit[3], traderLimit, true);
                     PopulateUnderlyingValue(segmentNo);
@@ -1254,13 +1253,13 @@ namespace CommonFrontEnd.ViewModel
                     scripDetails = CPCode + underlying;
                     break;
                 case 5:
-                    segment = Order.shortScripSegment.EGR.ToString();
+                    segment = Enumerations.Order.shortScripSegment.EGR.ToString();
                     if (Limit.g_Limit != null && Limit.g_Limit.Length != 0)
                         traderLimit = CommonFunctions.FOE_GetTraderLimit(Limit.g_Limit[3], traderLimit, true);
                     scripDetails = CPCode + separator + MasterSharedMemory.objScripMasterDictAll[FOESelectedScripCode].GroupName;
                     break;
                 case 7:
-                    segment = Order.shortScripSegment.NEQUITY.ToString();
+                    segment = Enumerations.Order.shortScripSegment.NEQUITY.ToString();
                     scripDetails = MasterSharedMemory.objScripMasterDictAll[FOESelectedScripCode].GroupName;
                     break;
             }
@@ -1319,8 +1318,8 @@ namespace CommonFrontEnd.ViewModel
                     }
                     else
                     {
-                        if (IndexDetailsVM.IndexDetailsDict.ContainsKey((int)assetToken))
-                            UnderlyingValue = string.Format("{0:0.00}", (IndexDetailsVM.IndexDetailsDict[(int)assetToken].IndexValue / Math.Pow(10, 2)));
+                        if (BroadcastMaster.BroadcastMasterMemory.objIndicesDict.ContainsKey((int)assetToken))
+                            UnderlyingValue = string.Format("{0:0.00}", (BroadcastMaster.BroadcastMasterMemory.objIndicesDict[(int)assetToken].IndexValue / Math.Pow(10, 2)));
                     }
                     break;
                 case 3:
@@ -1431,7 +1430,7 @@ namespace CommonFrontEnd.ViewModel
 
                 if (_scripDetailsConsumerModel.listBestFive != null && _scripDetailsConsumerModel.listBestFive.Count() > 0)
                 {
-                    if (_buySellFlag == Order.BuySellFlag.B.ToString())
+                    if (_buySellFlag == Enumerations.Order.BuySellFlag.B.ToString())
                     {
                         if (_scripDetailsConsumerModel.listBestFive[0].SellRateL != 0)
                         {
@@ -1451,7 +1450,7 @@ namespace CommonFrontEnd.ViewModel
                             }
                         }
                     }
-                    else if (_buySellFlag == Order.BuySellFlag.S.ToString())
+                    else if (_buySellFlag == Enumerations.Order.BuySellFlag.S.ToString())
                     {
                         if (_scripDetailsConsumerModel.listBestFive[0].BuyRateL != 0)
                         {
@@ -1547,7 +1546,7 @@ namespace CommonFrontEnd.ViewModel
             string tempClientLst = string.Empty;
             // FOESelectedSegName still holds the previously selected scrip's segment here, because
             // the new scrip is applied only further down.
-            if (FOESelectedSegName == Order.ScripSegment.NEquity.ToString())
+            if (FOESelectedSegName == Enumerations.Order.ScripSegment.NEquity.ToString())
             {
                 if (MasterSharedMemory.objBOWClientMasterDictBase != null && MasterSharedMemory.objBOWClientMasterDictBase.Count() > 0 &&
                   MasterSharedMemory.objBOWClientMasterDictBase.Values.Any(cc => cc.LoginId == cWSWDetailPositionModel.ClientID))
@@ -1618,7 +1617,7 @@ namespace CommonFrontEnd.ViewModel
             else
                 TotalQty = Convert.ToString(scripWiseDetailPositionMode.NetQty);
             string tempClientLst = string.Empty;
-            if (FOESelectedSegName == Order.ScripSegment.NEquity.ToString())
+            if (FOESelectedSegName == Enumerations.Order.ScripSegment.NEquity.ToString())
             {
                 if (MasterSharedMemory.objBOWClientMasterDictBase != null && MasterSharedMemory.objBOWClientMasterDictBase.Count() > 0 &&
                   MasterSharedMemory.objBOWClientMasterDictBase.Values.Any(cc => cc.LoginId == scripWiseDetailPositionMode.ClientID))
@@ -1847,7 +1846,7 @@ namespace CommonFrontEnd.ViewModel
                 string _price = string.Empty;
                 string _securityId = string.Empty;
                 string _cAccount = string.Empty;
-                string _orderType = Order.Modes.A.ToString();
+                string _orderType = Enumerations.Order.Modes.A.ToString();
                 string _retType = string.Empty;
 
                 // All validators report through the shared _validateReply and _validateReplyType
@@ -1868,7 +1867,7 @@ namespace CommonFrontEnd.ViewModel
                 bool _isNewIOC = false;
                 bool _allOrNone = false;
 
-                string _buySell = Order.BuySellFlag.B.ToString();
+                string _buySell = Enumerations.Order.BuySellFlag.B.ToString();
 
                 _sId = FOESelectedScripId?.TrimStart().TrimEnd();
                 _sCodeHex = FOESelectedScripCode;
@@ -1882,7 +1881,7 @@ namespace CommonFrontEnd.ViewModel
                 _retType = RetTypeSelected?.TrimStart().TrimEnd();
                 _ssegment = CommonFunctions.GetSegmentID(_sCodeHex);
 
-                if (_ssegment == Order.ScripSegment.NEquity.ToString())
+                if (_ssegment == Enumerations.Order.ScripSegment.NEquity.ToString())
                 {
                     objOrderModel.IsBOWOrder = true;
                 }
@@ -2045,7 +2044,7 @@ namespace CommonFrontEnd.ViewModel
                 // ValidateRetention1 rather than to hold an error. This is why it is not cleared
                 // immediately before that call.
                 if (objOrderModel.IsBOWOrder)
-                    _validateReply = Order.ScripSegment.NEquity.ToString();
+                    _validateReply = Enumerations.Order.ScripSegment.NEquity.ToString();
 
                 Validations.ValidateRetention1(_msgIdentifier, _retType, ref _validateReply, ref _validateReplyType, 'N');
                 

@@ -979,8 +979,8 @@ namespace CommonFrontEnd.ViewModel.Order
                             // pending 300 and traded 200 give PendingQuantity 500.
                             if (order.isInstOrder)
                             {
-                                int pendingQty = CommonFrontEnd.Common.CommonFunctions.GetTotalPendingQtyOfInstruction(order.TimeBasedSliceID);
-                                var tradedQty = CommonFrontEnd.Common.CommonFunctions.GetTotalTradedQtyofInstruction(order.TimeBasedSliceID);
+                                int pendingQty = CommonFrontEnd.Common.CommonFunctions.GetTotalPendingQtyOfInstruction(order.TimeBasedSliceID, 0);
+                                var tradedQty = CommonFrontEnd.Common.CommonFunctions.GetTotalTradedQtyofInstruction(order.TimeBasedSliceID, 0);
                                 // InstructionMemory is indexed by TimeBasedSliceID, so the slice
                                 // ID also serves as the instruction key here.
                                 MainWindowVM.GetInstance.InstructionMemory[order.TimeBasedSliceID].PendingQuantity =
@@ -1074,6 +1074,38 @@ namespace CommonFrontEnd.ViewModel.Order
             OrderSliceTimeBasedExecutionWindow?.Hide();
 
             MainWindowVM.FocusOnMainWindow();
+        }
+        /// <summary>
+        /// The slicing screen stored new slices while every instruction type and identifier is
+        /// shown: the identifier list and the grid are read again from the slicing memory.
+        /// </summary>
+        public void IntialLoadOTP()
+        {
+            GetSliceIdentifierList();
+            OnRefreshCommand(null);
+        }
+
+        /// <summary>
+        /// The slicing screen stored slices under the identifier shown: its rows are read again.
+        /// </summary>
+        public void AddOrderIntoSliceTimeBasedList(int sliceID)
+        {
+            if (SelectedSliceIdentifier == sliceID.ToString())
+                OnRefreshCommand(null);
+        }
+
+        /// <summary>
+        /// Shows the rows and the summary of the identifier just selected by the slicing screen.
+        /// </summary>
+        public void LoadOrderTimeSliced()
+        {
+            int sliceID;
+            SelectedOrderSliceIdentifierChanged();
+            if (int.TryParse(SelectedSliceIdentifier, out sliceID))
+            {
+                SetTimeBasedSliceQuantitySummary(sliceID);
+                SetTimeBasedSliceSummaryListToView(sliceID);
+            }
         }
         #endregion
     }

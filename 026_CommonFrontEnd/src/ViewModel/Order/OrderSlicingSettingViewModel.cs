@@ -10,6 +10,8 @@ using static CommonFrontEnd.ViewModel.Order.OrderSlicingViewModel;
 
 namespace CommonFrontEnd.ViewModel.Order
 {
+    // The slicing limits the slicing window reads (슥.UtilityHelper, also read there as SettingModel).
+    using OrderSlicingVM = 슥.UtilityHelper;
     public class OrderSlicingSettingViewModel : BaseViewModel
     {
         public static OrderSlicingSettingView orderSlicingSettingView = null;

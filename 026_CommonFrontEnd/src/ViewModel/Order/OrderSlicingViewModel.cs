@@ -23,6 +23,10 @@ namespace CommonFrontEnd.ViewModel.Order
 {
     // The login session (MarketWatch.Shared.SessionData) read under another name.
     using SessionMemory = MarketWatch.Shared.SessionData;
+    // The slicing limits and defaults (maximum value, disclosed percentage, retention, input parameter).
+    using SettingModel = 슥.UtilityHelper;
+    // The time-based slice execution window's view model.
+    using OrderSliceTimeBasedVM = OrderSliceTimeBasedExecutionVM;
     /// <summary>
     /// View model for the order slicing window. It splits one equity order into full-size and
     /// partial slices, either sent at once (Normal) or given a fire time each (TimeBased), and
@@ -3084,14 +3088,14 @@ namespace CommonFrontEnd.ViewModel.Order
                         }
                         else
                         {
-                            // Identifiers below 130000 are listed under OTI and above 130000 under
-                            // OTO.
-                            if (OrderSliceTimeBasedVM.GetInstance.SelectedInstructionType == "OTI" && timeBasedSliceId < 130000)
+                            // Identifiers below 130000 are listed under Institution and above 130000
+                            // under Normal.
+                            if (OrderSliceTimeBasedVM.GetInstance.SelectedInstructionType == OrderSliceTimeBasedVM.INSTITUTION && timeBasedSliceId < 130000)
                             {
                                 if (!OrderSliceTimeBasedVM.GetInstance.SliceIdentifierList.Any(a => a == timeBasedSliceId.ToString()))
                                     OrderSliceTimeBasedVM.GetInstance.SliceIdentifierList.Add(timeBasedSliceId.ToString());
                             }
-                            else if (OrderSliceTimeBasedVM.GetInstance.SelectedInstructionType == "OTO" && timeBasedSliceId > 130000)
+                            else if (OrderSliceTimeBasedVM.GetInstance.SelectedInstructionType == OrderSliceTimeBasedVM.NORMAL && timeBasedSliceId > 130000)
                             {
                                 if (!OrderSliceTimeBasedVM.GetInstance.SliceIdentifierList.Any(a => a == timeBasedSliceId.ToString()))
                                     OrderSliceTimeBasedVM.GetInstance.SliceIdentifierList.Add(timeBasedSliceId.ToString());

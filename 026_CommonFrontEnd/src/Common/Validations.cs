@@ -157,15 +157,15 @@ namespace CommonFrontEnd.Common
                         // SLM goes through the limit-price checks only when market protection is
                         // bypassed. Otherwise it is handled by the protection-percentage block
                         // further down.
-                        if ((omodel.OrderType == EnumController.Enumerations.OrderType.L.ToString())
-                                || (omodel.OrderType == EnumController.Enumerations.OrderType.SLL.ToString())
+                        if ((omodel.OrderType == Enumerations.OrderType.L.ToString())
+                                || (omodel.OrderType == Enumerations.Order.OrderType.SLL.ToString())
                                 || ((omodel.OrderType.ToUpper() == Enumerations.Order.OrderType.SLM.ToString())
                                             && ByPassMktProt == true))
                         {
                             if (!ValidatePrice(rate, trgPrice, omodel, ref Validate_Message, DecimalPoint))
                                 return false;
                         }
-                        else if (omodel.OrderType == EnumController.Enumerations.OrderType.MKT.ToString())
+                        else if (omodel.OrderType == Enumerations.Order.OrderType.MKT.ToString())
                         {
 
                             long lPrice = 0;

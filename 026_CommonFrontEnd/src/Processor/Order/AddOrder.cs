@@ -416,9 +416,9 @@ namespace CommonFrontEnd.Processor.Order
 
                         // The stop-loss and OCO entry buttons are re-enabled on every non-odd-lot
                         // reply, whether it succeeded or failed.
-                        ScriptTradeModel.GETInstance.SLMarketbtnEnability = true;//TASK18012017
-                        ScriptTradeModel.GETInstance.SLLimitbtnEnability = true;//TASK18012017
-                        ScriptTradeModel.GETInstance.btnOCOLimitEnability = true;//TASK18012017
+                        OrderEntryVM.GetInstance.SLMarketbtnEnability = true;//TASK18012017
+                        OrderEntryVM.GetInstance.SLLimitbtnEnability = true;//TASK18012017
+                        OrderEntryVM.GetInstance.btnOCOLimitEnability = true;//TASK18012017
                         if (objOrder.ReplyCode == Constants.Success)
                         {
                             // Market-protection limit orders are booked as StopExist. All other
@@ -473,9 +473,9 @@ namespace CommonFrontEnd.Processor.Order
                     }
                     else
                     {
-                        ScriptTradeModel.GETInstance.SLMarketbtnEnability = true;//TASK18012017
-                        ScriptTradeModel.GETInstance.SLLimitbtnEnability = true;//TASK18012017
-                        ScriptTradeModel.GETInstance.btnOCOLimitEnability = true;//TASK18012017
+                        OrderEntryVM.GetInstance.SLMarketbtnEnability = true;//TASK18012017
+                        OrderEntryVM.GetInstance.SLLimitbtnEnability = true;//TASK18012017
+                        OrderEntryVM.GetInstance.btnOCOLimitEnability = true;//TASK18012017
                         objOrder = CreateOrderObjectOnSuccess(oOrderReply);
                         objOrder.InternalOrderStatus = OrderExecutionStatus.Deleted.ToString();
                         if (objOrder.IsBatchOrder)

@@ -19,6 +19,8 @@ namespace CommonFrontEnd.Processor.Order
 {
     // The login session (MarketWatch.Shared.SessionData) read under another name.
     using GETAccess = MarketWatch.Shared.SessionData;
+    // The odd lot order entry (screen 12), which shows the reply to its order.
+    using TradeConfirmViewModel = CommonFrontEnd.ViewModel.Order.OddLotOrderEntryVM;
     /// <summary>
     /// Wraps one of two request converters: the legacy converter for OrderNomralRequest, or the
     /// order-model converter for OrderModel and back-office requests. Each constructor sets only

@@ -77,7 +77,7 @@ namespace CommonFrontEnd.Processor.Trade
             // Limits are validated against the downloaded trade only when not logged in to BOW.
             if (MainWindow.GETInstance.IsBOWLoggedIN == false)
             {
-                CommonFunctions.ValidateLimit(RepositoryMW.limits, 0, SharedMemories.Limit.TRDDNLD, CommonFunctions.GetSegmentID(tradeUMS.ScripCode), tradeUMS);
+                CommonFunctions.ValidateLimit("limits", 0, SharedMemories.Limit.TRDDNLD, CommonFunctions.GetSegmentID(tradeUMS.ScripCode), tradeUMS);
             }
             if (MainWindowVM.AddOddLotUMSInMemory != null && MainWindowVM.AddOddLotUMSInMemory.Count > 0)
             {

@@ -6,6 +6,8 @@ using CommonFrontEnd.Common;
 
 namespace CommonFrontEnd.View.Order
 {
+    // The guidelines text and its close commands (UserManual.UserManualViewModel).
+    using HelpGuidelinesVM = UserManual.UserManualViewModel;
     /// <summary>
     /// Interaction logic for HelpGuidelines.xaml
     /// </summary>

@@ -173,7 +173,7 @@ namespace CommonFrontEnd.ViewModel.Order
             oBasketOrderEntry = Application.Current.Windows.OfType<BasketOrderEntry>().FirstOrDefault();
 
             BuySellWindow(null);
-            AllOrderColorVariable.objAllOrderColorVariable += ObjAllOrderColorVariable_objAllOrderColorVariable;
+            AllOrderColorVariable.AllOrderInstance += ObjAllOrderColorVariable_objAllOrderColorVariable;
             ObjAllOrderColorVariable_objAllOrderColorVariable();
             if (BasketWindow == null)
                 BasketWindow = Application.Current.Windows.OfType<BasketOrderEntry>().FirstOrDefault();
@@ -2400,7 +2400,7 @@ namespace CommonFrontEnd.ViewModel.Order
         /// </summary>
         private void OpenProfilingWindow()
         {
-            if (Common.LoginCredential.GETInstance.IsLoggedIN)
+            if (MarketWatch.Shared.SessionData.GETInstance.IsLoggedIN)
             {
                 oBasketOrderEntry = Application.Current.Windows.OfType<BasketOrderEntry>().FirstOrDefault();
                 if (oBasketOrderEntry != null)

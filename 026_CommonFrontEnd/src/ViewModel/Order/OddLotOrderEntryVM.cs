@@ -2538,5 +2538,51 @@ namespace CommonFrontEnd.ViewModel.Order
             this.RateOddLot = string.Empty;
             this.OrderId = string.Empty;
         }
+
+        private bool isViewReply;
+        /// <summary>
+        /// Whether the window shows the reply to its last order (set when the order processor
+        /// refuses the order before it is sent and leaves its reason in ErrorMsg).
+        /// </summary>
+        public bool IsViewReply
+        {
+            get { return this.isViewReply; }
+            set { this.isViewReply = value; this.NotifyPropertyChanged(nameof(this.IsViewReply)); }
+        }
+
+        /// <summary>
+        /// Clears the order being entered; with clearReply also the reply to the last order, so
+        /// the window opens empty next time.
+        /// </summary>
+        public void ResetOrderingInfo(bool clearReply)
+        {
+            this.ClearValues();
+            if (clearReply)
+            {
+                this.IsViewReply = false;
+                this.ErrorMsg = string.Empty;
+            }
+        }
+
+        /// <summary>
+        /// Takes the scrip of the order grabbed in the grab window; the grab window has already
+        /// set the side, order id, rate and quantity of the order to match. A grabbed order handed
+        /// over as the parameter gives its own id, rate and quantity.
+        /// </summary>
+        public void SetOrderDetails(object grabbedOrder)
+        {
+            GrabOddLotOrderEntryVM grab = GrabOddLotOrderEntryVM.GetInsatance;
+            if (!string.IsNullOrEmpty(grab.SelectedScripCode) && this.SelectedScripCode != grab.SelectedScripCode)
+                this.SelectedScripCode = grab.SelectedScripCode;
+            OrderModel order = grabbedOrder as OrderModel;
+            if (order != null)
+            {
+                this.OrderId = order.OrderId;
+                this.TotalQtyOddLot = order.PendingQuantity.ToString();
+                this.RateOddLot = CommonFunctions.GetRatePaiseToRupee((double)order.Price, 2);
+            }
+            this.IsViewReply = false;
+            this.ErrorMsg = string.Empty;
+        }
     }
 }

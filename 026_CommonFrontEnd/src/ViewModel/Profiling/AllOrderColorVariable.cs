@@ -25,6 +25,9 @@ namespace CommonFrontEnd.ViewModel.Profiling
         /// <summary>The instance</summary>
         private static AllOrderColorVariable instance;
 
+        /// <summary>Raised when the order colours change, so the open books repaint.</summary>
+        public static System.Action AllOrderInstance;
+
         /// <summary>
         /// Gets or sets the color code for All Order Back Ground.
         /// </summary>

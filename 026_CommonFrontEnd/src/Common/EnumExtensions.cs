@@ -5,7 +5,7 @@ using System.Linq;
 namespace CommonFrontEnd.Common
 {
     /// <summary>The text an enumeration value stands for: its Description, else its name.</summary>
-    public static class EnumExtensions
+    public static partial class EnumExtensions
     {
         public static string GetDescription(this Enum value)
         {

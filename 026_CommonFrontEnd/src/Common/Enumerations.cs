@@ -3,7 +3,7 @@ namespace CommonFrontEnd.Common
     /// <summary>
     /// The enumerations of the front end, grouped by area.
     /// </summary>
-    public static class Enumerations
+    public static partial class Enumerations
     {
         public const string AssignedQty = "AssignedQty";
         public const string TraderName = "TraderName";
@@ -37,7 +37,7 @@ namespace CommonFrontEnd.Common
         public const string ExportMsg = "Export";
         public const string Visible = "Visible";
         public const string Hidden = "Hidden";
-        public static class Order
+        public static partial class Order
         {
             public const string Select = "Select";
             public enum ScripSegment

@@ -907,7 +907,7 @@ namespace CommonFrontEnd.Common
         /// <returns>boolean CheckBOWStatus</returns>
         public static bool CheckBOWLoggedinStatus()
         {
-            if (!CommonFrontEnd.Main.MainWindow.GETInstance.IsBOWLoggedIN)
+            if (!MarketWatch.Shared.SessionData.GETInstance.IsBOWLoggedIN)
             {
                 return true;
             }
@@ -928,7 +928,7 @@ namespace CommonFrontEnd.Common
             // skips, then the profiling list is checked, then the client master keys, then
             // clientIdAllowed.
             bool retvalue = true;
-            if (!CommonFrontEnd.Main.MainWindow.IsMoveToCMFCheckedGlobal)
+            if (!MarketWatch.Shared.SessionData.IsMoveToCMFCheckedGlobal)
             {
                 if (omodel.ClientId != ClientTypes.OWN.ToString() && omodel.ClientType != ClientTypes.OWN.ToString())
                 {

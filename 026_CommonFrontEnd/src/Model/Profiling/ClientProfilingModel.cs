@@ -38,6 +38,12 @@ namespace CommonFrontEnd.Model.Profiling
 
         public string ClientCode => ShortClientId;
 
+        /// <summary>The code the client is listed under (its short id).</summary>
+        public string Code => ShortClientId;
+
+        /// <summary>Whether the client is one of the admin's clients (MST_ADMIN), whose status and rights the order checks read.</summary>
+        public bool isAdminClient { get; set; }
+
         public string ClientId => ShortClientId;
 
         /// <summary>The client's status code, 1 when active; a status that is no number counts as active.</summary>

@@ -378,7 +378,7 @@ namespace CommonFrontEnd.Processor.Order
                     }
                     // The block-deal flag is passed through as received. Only the CharValueY value
                     // registers the security as a block-deal scrip.
-                    objScripDetails.BlockDeal_c = entNcasQuerMktInfoRply.AlNnFlag_c;
+                    objScripDetails.BlockDeal_c = (entNcasQuerMktInfoRply.AlNnFlag_c ?? string.Empty).FirstOrDefault();
                     if (objScripDetails.BlockDeal_c == MemberQueryConstants.CharValueY)
                         CommonFunctions.UpdateBlockDealScrip(entNcasQuerMktInfoRply.ScripCode_l);
                     AddingToMasterBroadcastMemory(objScripDetails);

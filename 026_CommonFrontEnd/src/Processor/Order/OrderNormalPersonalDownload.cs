@@ -268,7 +268,7 @@ namespace CommonFrontEnd.Processor.Order
                                 oModel.Segment = CommonFunctions.GetSegmentID(eOrderNomralUMSGrp.ScripCode);
                             else
                                 oModel.Segment = CommonFunctions.GetSegmentID(oModel.ScripCode);
-                            oModel.SegmentFlag = CommonFunctions.SegmentFlag(oModel.Segment);
+                            oModel.SegmentFlag = CommonFunctions.GetSegment(oModel.Segment);
                             // Parts are not padded here, so 9:05:03 is shown as "9:5:3".
                             oModel.Time = string.Format("{0}:{1}:{2}", oModel.Hour, oModel.Minute, oModel.Second);
                             // Overwrites the tag written in the institutional branch with the same
@@ -281,7 +281,7 @@ namespace CommonFrontEnd.Processor.Order
                         if (oModel != null)
                         {
                             oModel.Exchange = Exchanges.ZALVITRO.ToString();
-                            oModel.TickSize = CommonFunctions.GetTickSize(oModel.ScripCode);
+                            oModel.TickSize = CommonFunctions.GetTickSize(oModel.ScripCode).ToString();
                             oModel.MarketLot = System.Convert.ToInt32(CommonFunctions.GetMarketLot(oModel.ScripCode));
                             // Names are padded to at least 11 characters for column display.
                             oModel.ScripName = CommonFunctions.GetScripName(oModel.ScripCode, oModel.Exchange, oModel.Segment).PadRight(11, ' ');

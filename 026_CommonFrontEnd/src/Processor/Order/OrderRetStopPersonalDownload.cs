@@ -173,7 +173,7 @@ namespace CommonFrontEnd.Processor.Order
                            oMdl.ParticipantCode = eOrderStoplossUMSGrp.Cpcode;
                            oMdl.Filler_c = eOrderStoplossUMSGrp.Filler;
                            oMdl.Segment = CommonFunctions.GetSegmentID(oMdl.ScripCode);
-                           oMdl.SegmentFlag = CommonFunctions.SegmentFlag(oMdl.Segment);
+                           oMdl.SegmentFlag = CommonFunctions.GetSegment(oMdl.Segment);
                            oMdl.Time = string.Format("{0}:{1}:{2}", oMdl.Hour, oMdl.Minute, oMdl.Second);
                            // A "G" order with no limit price, int.MinValue, is shown with order
                            // type "S".
@@ -187,7 +187,7 @@ namespace CommonFrontEnd.Processor.Order
                        if (oMdl != null)
                        {
                            oMdl.Exchange = Exchanges.ZALVITRO.ToString();
-                           oMdl.TickSize = CommonFunctions.GetTickSize(oMdl.ScripCode);
+                           oMdl.TickSize = CommonFunctions.GetTickSize(oMdl.ScripCode).ToString();
                            oMdl.MarketLot = System.Convert.ToInt32(CommonFunctions.GetMarketLot(oMdl.ScripCode));
                            oMdl.ScripName = CommonFunctions.GetScripName(oMdl.ScripCode, Exchanges.ZALVITRO.ToString(), oMdl.Segment).PadRight(11, ' ');
                            oMdl.Symbol = CommonFunctions.GetScripId(oMdl.ScripCode, Exchanges.ZALVITRO.ToString(), oMdl.Segment).Trim();

@@ -208,7 +208,7 @@ namespace CommonFrontEnd.Processor.Trade
                 Order.Minute = oTradeUMS.Minute.ToString();
                 Order.Second = oTradeUMS.Second.ToString();
                 Order.Time = string.Format("{0}:{1}:{2}", Order.Hour, Order.Minute, Order.Second);
-                Order.SegmentFlag = CommonFunctions.SegmentFlag(Order.Segment);
+                Order.SegmentFlag = CommonFunctions.GetSegment(Order.Segment);
                 if (Order is OrderModel oModel)
                 {
                     oModel.ScripName = oTradeUMS.ScripName;

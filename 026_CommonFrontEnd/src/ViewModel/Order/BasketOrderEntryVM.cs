@@ -730,7 +730,7 @@ namespace CommonFrontEnd.ViewModel.Order
             ClientypeLst.Add(Common.Enumerations.Order.ClientTypes.INST.ToString());
             ClientypeLst.Add(Common.Enumerations.Order.ClientTypes.OWN.ToString());
             ClientypeLst.Add(Common.Enumerations.Order.ClientTypes.SPLCLI.ToString());
-            this.clientTypeSelected = ClientypeLst[(int)BasketOEModel.ClientType.ClientItem];
+            this.clientTypeSelected = ClientypeLst[0];
             this.isClientTyprToUpgrade = true;
         }
         /// <summary>
@@ -1627,7 +1627,7 @@ namespace CommonFrontEnd.ViewModel.Order
                                 }
                                 else
                                 {
-                                    string ClientID = CommonFunctions.SetCompleteClientID(itemModel.ClientId);
+                                    ClientID = CommonFunctions.SetCompleteClientID(itemModel.ClientId);
                                     if (!string.IsNullOrEmpty(ClientID))
                                         oBasketOrderModel.ClientId = ClientID;
                                 }
@@ -1644,7 +1644,7 @@ namespace CommonFrontEnd.ViewModel.Order
                         }
                         else
                         {
-                            string ClientID = CommonFunctions.SetCompleteClientID(itemModel.ClientId);
+                            ClientID = CommonFunctions.SetCompleteClientID(itemModel.ClientId);
                             if (!string.IsNullOrEmpty(ClientID))
                                 oBasketOrderModel.ClientId = ClientID;
                         }

@@ -127,7 +127,7 @@ namespace CommonFrontEnd.ViewModel.Order
             // limits below always work on the formatted text.
             set
             {
-                value = CommonFunctions.PricePrecisionFormattingUsingScripcode(value, ScripCodeId);
+                value = CommonFunctions.PricePrecisionFormattingUsingScripcode(value, CommonFunctions.GetScripCodeFromScripID(ScripCodeId));
                 m_LastTradedPrice = value;
                 NotifyPropertyChanged("LastTradedPrice");
                 LastTradedPriceChanged();

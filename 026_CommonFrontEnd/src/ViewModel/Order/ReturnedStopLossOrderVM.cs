@@ -330,7 +330,7 @@ namespace CommonFrontEnd.ViewModel.Order
                 AddSubMenuProfile = new ObservableCollection<string>();
 
             AddSubMenuProfile.Clear();
-            ObservableCollection<string> lstProfileName = CommonFunctions.LoadColumnProfileForWindows(Constants.WindowName.RStopExistOrder);
+            ObservableCollection<string> lstProfileName = (ObservableCollection<string>)CommonFunctions.LoadColumnProfileForWindows(Constants.WindowName.RStopExistOrder);
             foreach (string profileName in lstProfileName)
             {
                 AddSubMenuProfile.Add(profileName);

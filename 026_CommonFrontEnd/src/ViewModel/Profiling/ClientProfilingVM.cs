@@ -64,7 +64,8 @@ namespace CommonFrontEnd.ViewModel.Profiling
                 CPCodeCurrency = c.CPCodeCurrency,
                 CPCodeEquity = c.CPCodeEquity,
                 CPCodeCommodity = c.CPCodeCommodity,
-                CPCodeEGR = c.CPCodeEgr
+                CPCodeEGR = c.CPCodeEgr,
+                isAdminClient = MasterSharedMemory.objDictlistOfAdmin.ContainsKey(c.CompleteClientId ?? string.Empty) || MasterSharedMemory.objDictlistOfAdmin.ContainsKey(c.ShortClientId ?? string.Empty)
             }));
             DisplayTotalClients();
             OnClientProfilingChange?.Invoke();

@@ -159,7 +159,7 @@ namespace CommonFrontEnd.ViewModel.Trade
                                 tw.Write(tw.NewLine);
 
                             }
-                            MessageBox.Show(MWGlobalization.PersonalDownloadFileSuccessSave + saveFile.FileName.ToString(), LoginDetails.GETInstance.MsgResManager.GetString("msgBoxMessage_Caption"), MessageBoxButton.OK, MessageBoxImage.Asterisk);
+                            MessageBox.Show(MWGlobalization.PersonalDownloadFileSuccessSave + saveFile.FileName.ToString(), CommonFunctions.GetResourceValue("msgBoxMessage_Caption"), MessageBoxButton.OK, MessageBoxImage.Asterisk);
                         }
                     }
                 }
@@ -172,7 +172,7 @@ namespace CommonFrontEnd.ViewModel.Trade
                 catch (Exception ex)
                 {
                     ExceptionUtility.LogError(ex, -1, "");
-                    MessageBox.Show(MWGlobalization.CouldNotWriteFile, LoginDetails.GETInstance.MsgResManager.GetString("msgBoxError_Caption"),
+                    MessageBox.Show(MWGlobalization.CouldNotWriteFile, CommonFunctions.GetResourceValue("msgBoxError_Caption"),
                     MessageBoxButton.OK,
                     MessageBoxImage.Error);
                 }
@@ -298,7 +298,7 @@ namespace CommonFrontEnd.ViewModel.Trade
                     }
                     // This sits outside the role check, so the success message appears even when
                     // no rows were written.
-                    MessageBox.Show(MWGlobalization.PersonalDownloadFileSuccessSave + saveFile.FileName.ToString(), LoginDetails.GETInstance.MsgResManager.GetString("msgBoxMessage_Caption"), MessageBoxButton.OK, MessageBoxImage.Asterisk);
+                    MessageBox.Show(MWGlobalization.PersonalDownloadFileSuccessSave + saveFile.FileName.ToString(), CommonFunctions.GetResourceValue("msgBoxMessage_Caption"), MessageBoxButton.OK, MessageBoxImage.Asterisk);
                 }
                 catch (IOException)
                 {
@@ -309,7 +309,7 @@ namespace CommonFrontEnd.ViewModel.Trade
                 catch (Exception ex)
                 {
                     ExceptionUtility.LogError(ex, -1, "");
-                    MessageBox.Show(MWGlobalization.CouldNotWriteFile, LoginDetails.GETInstance.MsgResManager.GetString("msgBoxError_Caption"),
+                    MessageBox.Show(MWGlobalization.CouldNotWriteFile, CommonFunctions.GetResourceValue("msgBoxError_Caption"),
                     MessageBoxButton.OK,
                     MessageBoxImage.Error);
                 }

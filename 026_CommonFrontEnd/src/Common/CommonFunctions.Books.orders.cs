@@ -25,5 +25,14 @@ namespace CommonFrontEnd.Common
                     grid.ScrollIntoView(grid.SelectedItem);
             }
         }
+
+        /// <summary>
+        /// A rate in paise shown in rupees with the given number of decimals (the scrip's, which
+        /// the books look up first); empty when there is no rate.
+        /// </summary>
+        public static string ChangeLimitRate(double rate, int decimals, int scripCode = 0)
+        {
+            return rate == 0 ? string.Empty : DisplayInDecimalFormat(rate, decimals);
+        }
     }
 }

@@ -191,6 +191,8 @@ namespace CommonFrontEnd.Model.Profiling
         // The profile and column names, read under these names by the touchline's profile menu.
         public string PolicyName => ColProfile;
         public string Columninfo => ColumnName;
+        // The profile name as the institution screens read it.
+        public string ProfileName => ColProfile;
 
         public event global::System.ComponentModel.PropertyChangedEventHandler PropertyChanged;
         /// <summary>

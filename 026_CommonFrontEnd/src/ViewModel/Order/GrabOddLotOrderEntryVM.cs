@@ -296,6 +296,27 @@ namespace CommonFrontEnd.ViewModel.Order
             }
         }
 
+        private string _WindowColour = string.Empty;
+
+        /// <summary>
+        /// The colour the window is shown in: the side of the order last grabbed from it (the odd
+        /// lot entry's buy or sell colour); empty for the default look.
+        /// </summary>
+        public string WindowColour
+        {
+            get { return _WindowColour; }
+            set { _WindowColour = value; NotifyPropertyChanged(nameof(WindowColour)); }
+        }
+
+        /// <summary>
+        /// The window is opened again from the menu or its key: the colour of an earlier grab is
+        /// taken off, so it opens in the default look.
+        /// </summary>
+        public void SetResetTheme(object key)
+        {
+            WindowColour = string.Empty;
+        }
+
 
         
         #endregion Properties

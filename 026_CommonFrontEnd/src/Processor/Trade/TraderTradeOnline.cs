@@ -77,7 +77,7 @@ namespace CommonFrontEnd.Processor.Trade
             // Limits are validated against the downloaded trade only when not logged in to BOW.
             if (MainWindow.GETInstance.IsBOWLoggedIN == false)
             {
-                CommonFunctions.ValidateLimit(RepositoryMW.limits, 0, SharedMemories.Limit.TRDDNLD, CommonFunctions.GetSegmentID(tradeUMS.ScripCode), tradeUMS);
+                CommonFunctions.ValidateLimit("limits", 0, SharedMemories.Limit.TRDDNLD, CommonFunctions.GetSegmentID(tradeUMS.ScripCode), tradeUMS);
             }
             if (MainWindowVM.AddOddLotUMSInMemory != null && MainWindowVM.AddOddLotUMSInMemory.Count > 0)
             {
@@ -208,7 +208,7 @@ namespace CommonFrontEnd.Processor.Trade
                 Order.Minute = oTradeUMS.Minute.ToString();
                 Order.Second = oTradeUMS.Second.ToString();
                 Order.Time = string.Format("{0}:{1}:{2}", Order.Hour, Order.Minute, Order.Second);
-                Order.SegmentFlag = CommonFunctions.SegmentFlag(Order.Segment);
+                Order.SegmentFlag = CommonFunctions.GetSegment(Order.Segment);
                 if (Order is OrderModel oModel)
                 {
                     oModel.ScripName = oTradeUMS.ScripName;

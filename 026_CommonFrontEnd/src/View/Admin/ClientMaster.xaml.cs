@@ -23,7 +23,7 @@ namespace CommonFrontEnd.View.Admin
             // it ownerless.
             if (Application.Current.MainWindow.IsLoaded)
                 Owner = Application.Current.MainWindow;
-            DataContext = new ClientMsterVM();
+            DataContext = new ClientMasterVM();
 
             PreviewKeyDown += ClientMaster_PreviewKeyDown;
 

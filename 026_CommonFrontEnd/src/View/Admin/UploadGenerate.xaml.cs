@@ -13,7 +13,7 @@ namespace CommonFrontEnd.View.Admin
         public Upload_Generate()
         {
             InitializeComponent();
-            DataContext = new Upload_GenerateVM();
+            DataContext = new Upload_Generate_VM();
             Owner = Application.Current.MainWindow;
 
             PreviewKeyDown += new KeyEventHandler(OnKeyDownHandler);

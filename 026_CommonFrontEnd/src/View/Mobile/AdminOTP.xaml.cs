@@ -5,6 +5,8 @@ using System.ComponentModel;
 using System.Security.Cryptography;
 using System.Windows;
 using System.Windows.Input;
+// The admin OTP window's view model, AdminOTPSendVM, under the name this view uses.
+using AdminOTPVM = MarketWatch.ViewModel.OTP.AdminOTPSendVM;
 
 namespace CommonFrontEnd.View.Mobile
 {

@@ -1,5 +1,6 @@
 using CommonFrontEnd.Common;
 using CommonFrontEnd.ViewModel;
+using MarketWatch.ViewModel.OTP;
 using System;
 using System.Windows;
 using System.Windows.Input;

@@ -19,7 +19,7 @@ namespace CommonFrontEnd.View.Settings
             InitializeComponent();
             // The shared view model instance means every window of this type shows and edits the
             // same settings.
-            DataContext = InternetBoltSettingsVM.GetInstance;
+            DataContext = 슥.InternetBoltSettingsViewModel.GetInstance;
         }
         #endregion
     }

@@ -14,7 +14,7 @@ namespace CommonFrontEnd.View.Settings
         {
             InitializeComponent();
 
-            this.DataContext = new MarketReportFrequencySettingsVM();
+            this.DataContext = new MarketMoverFrequencySettingsVM();
             // Owner is set before the window is shown, because WPF does not allow setting it on a
             // shown window.
             this.Owner = System.Windows.Application.Current.MainWindow;

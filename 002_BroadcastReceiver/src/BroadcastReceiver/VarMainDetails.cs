@@ -11,16 +11,27 @@ namespace BroadcastReceiver
     }
 
     /// <summary>
-    /// Value type of NewsMemory; no code reads a member of it.
+    /// One news item of NewsMemory, as the news window shows it.
     /// </summary>
     public class NewsMain
     {
+        public short NewsCategory;
+        public long NewsId;
+        public string NewsHeadline;
+        public string NewsURL;
     }
 
     /// <summary>
-    /// Element type of SessionMemory's queue; no code reads a member of it.
+    /// One session change of SessionMemory's queue, as the session broadcast window shows it.
     /// </summary>
     public class SessionMain
     {
+        public string MsgType;
+        public string Time;
+        public short ProductId;
+        public string MarketType;
+        public short SessionNo;
+        public string StartEndFlag;
+        public string SessionType;
     }
 }

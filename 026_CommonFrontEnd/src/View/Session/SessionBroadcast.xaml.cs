@@ -1,4 +1,5 @@
 using CommonFrontEnd.Common;
+using CommonFrontEnd.ViewModel;
 using System;
 using System.Windows;
 using System.ComponentModel;

@@ -23,6 +23,10 @@ using CommonFrontEnd.SharedMemories;
 using HTTPRequestHelper;
 using static CommonFrontEnd.Common.Enumerations;
 using static MarketWatch.Shared.SessionData;
+// The order entry view model, whose selected segment and scrip the commodity info menu reads.
+using ScripWatchVM = CommonFrontEnd.ViewModel.Order.OrderEntryVM;
+// The commodity info window's view model.
+using NseZalvitroCommonInfoModel = CommonFrontEnd.ViewModel.ScripInfoVM3;
 
 
 namespace CommonFrontEnd.ViewModel

@@ -22,8 +22,12 @@ using CommonFrontEnd.ViewModel.Order;
 using Renci.SshNet;
 using Utilities;
 using CommonFunctions = CommonFrontEnd.Common.CommonFunctions;
-// The order entry view model, read under the name of its normal window.
-using NormalOrderEntryVM = CommonFrontEnd.ViewModel.Order.OrderEntryVM;
+// The order entry view model, whose selected scrip the derivative and commodity info windows
+// look up.
+using MWScrips = CommonFrontEnd.ViewModel.Order.OrderEntryVM;
+// The info windows' view models: ScripInfo2 shares ScripInfo's, ScripInfo3 has its own.
+using ScripInfo2VM = CommonFrontEnd.ViewModel.ScripInfoVM;
+using ScripInfo3VM = CommonFrontEnd.ViewModel.ScripInfoVM3;
 
 namespace CommonFrontEnd.ViewModel
 {
@@ -67,16 +71,16 @@ namespace CommonFrontEnd.ViewModel
                             scripWindow.Show();
                             CommonFunctions.AddInWindowsDict(scripWindow);
 
-                            // _isEquity picks between two NormalOrderEntryVM setters. Unlike the
+                            // _isEquity picks between two ScripInfoVM setters. Unlike the
                             // other segments, this one does not depend on the order window being
                             // visible.
                             if (_isEquity)
                             {
-                                NormalOrderEntryVM.GetInstance.SetScripInfo2val_EQ(scripCode);
+                                ScripInfoVM.GetInstance.SetScripInfo2val_EQ(scripCode);
                             }
                             else
                             {
-                                NormalOrderEntryVM.GetInstance.SetScripInfoval_EQ(scripCode);
+                                ScripInfoVM.GetInstance.SetScripInfoval_EQ(scripCode);
                             }
 
                         }

@@ -223,9 +223,9 @@ namespace CommonFrontEnd.ViewModel
                                             // Pending auction orders for the same scrip are
                                             // refreshed from the raw broadcast, not the merged
                                             // record.
-                                            if (AuctionPendingVM.GetInstance.AuctionPendingCollection.Any(auction => auction.ScripId_ZalvitroToken_NseToken.ToString() == objBroadCast.ScripCode_l.ToString()))
+                                            if (AuctionPendingVM.GetInstance.AuctionPendingCollection.Any(auction => auction.ScripCode_l == objBroadCast.ScripCode_l.ToString()))
                                             {
-                                                AuctionPendingVM.GetInstance.Update_PENDING_PORT(objBroadCast);
+                                                AuctionPendingVM.GetInstance.btnChange_OnClickofBroadCast(objBroadCast);
                                             }
 
                                         }

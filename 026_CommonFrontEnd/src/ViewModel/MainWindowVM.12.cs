@@ -109,7 +109,8 @@ namespace CommonFrontEnd.ViewModel
             // the Admin check, which all read the role from SettingsManager.
             SettingsManager.Initialize();
 
-            ViewModel vm = new ViewModel();
+            // The reply's view model object (no class can be named ViewModel beside the namespace of that name).
+            BaseViewModel vm = new BaseViewModel();
 
             TradeRequest oTradeRequest = new TradeRequest();
 
@@ -672,13 +673,13 @@ namespace CommonFrontEnd.ViewModel
                 {
                     UtilityOrderDetails.GETInstance.CurrentOrderEntry = OrderEntryWindow.Normal.ToString().ToLower();
                     GetInstance.OrderEntryBuyWindow_Click(UI.BuyOrder);
-                    CM.NotifyPropertyChanged(UI.BuyOrder);
+                    NotifyStaticPropertyChanged(UI.BuyOrder);
                     UtilityOrderDetails.GETInstance.CurrentOrderEntry = OrderEntryWindow.Fast.ToString().ToLower();
                     GetInstance.OrderEntryBuyWindow_Click(UI.BuyOrder);
-                    if (BuyOrder.FoEntryInstance != null)
+                    if (FastOrderEntryViewModel.objFOE != null)
                     {
                         CloseFastOE = true;
-                        CM.GetInstance.CancelButtonClickCommon();
+                        FastOrderEntryViewModel.GetInstance.FastExitCommand();
                     }
                     UtilityOrderDetails.GETInstance.CurrentOrderEntry = UtilityOrderDetails.GETInstance.DefaultOrderEntry;
                 }

@@ -44,6 +44,8 @@ namespace CommonFrontEnd.ViewModel
 {
     // The request sender, Processor.ClientRequest, under another name.
     using ProcessContext = CommonFrontEnd.Processor.ClientRequest;
+    // The time based slice execution screen's view model, whose message the opener clears.
+    using MW_ScripVM = CommonFrontEnd.ViewModel.Order.OrderSliceTimeBasedExecutionVM;
     /// <summary>
     /// This is ViewModel class for the MainWindow.xaml
     /// </summary>
@@ -579,7 +581,7 @@ namespace CommonFrontEnd.ViewModel
                 WindowCaptureHelper.WindowCaptureHelperInterface(ConstantMessages.QueryCloseBoltWithYesNo, ConstantMessages.QuitConfirmation, CaptureSource.Popup);
                 string inputstr = MessageText;
                 CommonFunctions.WriteIntoInstitueErrorLogFile(Constants_CFE.OrderReplace, Constants_CFE.BlankString, Constants_CFE.BlankString, Constants_CFE.BlankString,
-                 Constants_CFE.BlankString, Constants_CFE.BlankString, inputstr);
+                 Constants_CFE.BlankString, Constants_CFE.BlankString, inputstr, 0, 0);
 
                 if (!GlobalMemoryBlocks.GETInstance.IsInstTerminal && GlobalMemoryBlocks.GETInstance.IsEqConnected)
                     GlobalMemoryBlocks.GETInstance.IsInstServerConnected = false;

@@ -42,6 +42,8 @@ using CommonFrontEnd.Model.Trade;
 
 namespace CommonFrontEnd.ViewModel
 {
+    // The market watch window (the namespace MarketWatch has the same name).
+    using MarketWatch = CommonFrontEnd.View.Touchline.MarketWatch;
     public sealed partial class MainWindowVM : BaseViewModel, INotifyPropertyChanged
     {
         #region // Code For Boltplus Closed Application
@@ -103,7 +105,7 @@ namespace CommonFrontEnd.ViewModel
                     {
                         if (getAucaudasWindow2.IsVisible)
                         {
-                            MainWindowVM.GetInstance.UpdateAuctionTradeinAd2TRflag = MarketWatch.UpdateAuctionTradeinAd2TRchkbox.ToString();
+                            MainWindowVM.GetInstance.UpdateAuctionTradeinAd2TRflag = Auction.AuctionTradeVM.UpdateAuctionTradeinAd2TRchkbox.ToString();
                         }
 
                         // Unlike the trade flag above, the auction flag is saved only when an
@@ -500,9 +502,9 @@ namespace CommonFrontEnd.ViewModel
             objScrip.LastTradeTime = string.Format("{0}:{1}:{2}", Br.LTP_HH_s.ToString("D2"), Br.LTP_MM_s.ToString("D2"), Br.LTP_SS_s.ToString("D2"));
 
             objScrip.Unit_c = Br.Unit_c;
-            objScrip.BlockDeal_c = Convert.ToString(Br.BlockDeal_c);
+            objScrip.BlockDeal_c = Br.BlockDeal_c;
             // A block deal code of "2" also registers the scrip in the block deal list.
-            if (objScrip.BlockDeal_c == "2")
+            if (objScrip.BlockDeal_c == '2')
                 CommonFunctions.UpdateBlockDealScrip(Br.ScripCode_l);
             return objScrip;
         }
@@ -574,7 +576,7 @@ namespace CommonFrontEnd.ViewModel
                     , BroadcastMasterMemory.objScripDetailsConDict[ScripCode].LTP_MM_s.ToString("D2"), BroadcastMasterMemory.objScripDetailsConDict[ScripCode].LTP_SS_s.ToString("D2"));
 
                 objScrip.Unit_c = BroadcastMasterMemory.objScripDetailsConDict[ScripCode].Unit_c;
-                objScrip.BlockDeal_c = Convert.ToString(BroadcastMasterMemory.objScripDetailsConDict[ScripCode].BlockDeal_c);
+                objScrip.BlockDeal_c = BroadcastMasterMemory.objScripDetailsConDict[ScripCode].BlockDeal_c;
 
                 objScrip.ChangeVal = BroadcastMasterMemory.objScripDetailsConDict[ScripCode].ChangeValue;
                 objScrip.ChangePercentage = BroadcastMasterMemory.objScripDetailsConDict[ScripCode].ChangePercentage;
@@ -585,7 +587,7 @@ namespace CommonFrontEnd.ViewModel
                 objScrip.UpperLPPRange = BroadcastMasterMemory.objScripDetailsConDict[ScripCode].UpperLPPRange;
                 objScrip.VolAsk = BroadcastMasterMemory.objScripDetailsConDict[ScripCode].VolAsk;
 
-                if (objScrip.BlockDeal_c == "2")
+                if (objScrip.BlockDeal_c == '2')
                     CommonFunctions.UpdateBlockDealScrip(ScripCode);
                 return objScrip;
             }

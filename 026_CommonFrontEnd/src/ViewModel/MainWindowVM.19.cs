@@ -539,8 +539,8 @@ namespace CommonFrontEnd.ViewModel
                         if(InstructionMemory != null && InstructionMemory.ContainsKey(insSplitId))
                         {
                             //Fetch total pending qty of Instructions under ParentInstructionId 
-                            int pendingInstQty = CommonFunctions.GetTotalPendingQtyOfInstruction(insSplitId);
-                            int tradeInstQty = CommonFunctions.GetTotalTradedQtyofInstruction(insSplitId);
+                            int pendingInstQty = CommonFunctions.GetTotalPendingQtyOfInstruction(insSplitId, 0);
+                            int tradeInstQty = CommonFunctions.GetTotalTradedQtyofInstruction(insSplitId, 0);
                             // PendingQuantity is the instruction's total quantity less what is
                             // already pending and already traded under it. For example, Quantity
                             // 1000 with 300 pending and 200 traded leaves 500. The result goes
@@ -606,7 +606,7 @@ namespace CommonFrontEnd.ViewModel
 
                 if (SessionManager.GETInstance.Role == Enumerations.Role.Admin.ToString())
                 {
-                    MenuInstSettings();
+                    staticDatatobincopiedinFullsnapshotdata();
                     Trade.AdminTradeViewVM.CreateAD2TR();
                 }
                 GetInstance.ADMINVisibility();
@@ -658,12 +658,12 @@ namespace CommonFrontEnd.ViewModel
                         UtilityOrderDetails.GETInstance.CurrentOrderEntry = Enumerations.OrderEntryWindow.Fast.ToString().ToLower();
                         GetInstance.OrderEntryBuyWindow_Click(Global.Global.NoGetOrderFlag);
 
-                        if (OrderEntryBuy.MiOESProInstance != null)
+                        if (FastOrderEntryViewModel.objFOE != null)
                         {
-                            // CloseFastOE is set before FastOE_MI_Close so that the close code can
+                            // CloseFastOE is set before FastExitCommand so that the close code can
                             // see this is a programmatic close.
                             CloseFastOE = true;
-                            OrderEntryBuy.GetInstance.FastOE_MI_Close();
+                            FastOrderEntryViewModel.GetInstance.FastExitCommand();
                         }
 
                         UtilityOrderDetails.GETInstance.CurrentOrderEntry = UtilityOrderDetails.GETInstance.DefaultOrderEntry;

@@ -955,7 +955,7 @@ namespace CommonFrontEnd.ViewModel
 
         /// <summary>
         /// Any exception while finding or showing the access rights window is logged with -1 and
-        /// the current algo trading ID. It is not rethrown, so the menu action never fails visibly.
+        /// the method's name. It is not rethrown, so the menu action never fails visibly.
         /// </summary>
         public void InstAccessRights()
         {
@@ -988,7 +988,7 @@ namespace CommonFrontEnd.ViewModel
             }
             catch (Exception ex)
             {
-                ExceptionUtility.LogError(ex, -1, STATIC.GETInstance.NewAlgoTradingID);
+                ExceptionUtility.LogError(ex, -1, nameof(InstAccessRights));
 
             }
         }

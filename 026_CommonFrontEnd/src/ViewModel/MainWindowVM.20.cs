@@ -43,7 +43,7 @@ namespace CommonFrontEnd.ViewModel
         private void OnDealerTrader(object parameter) => DealerTrader(null);
         #endregion
 
-        private void OnMenuCommandA(object parameter) => 슥();
+        private void OnMenuCommandA(object parameter) => MenuWatchEliteClick(null);
 
         private void OrderSlicing(object parameter) => OrderSlicing();
 
@@ -158,8 +158,7 @@ namespace CommonFrontEnd.ViewModel
         private void OpenEmailWindow(object parameter) => MenuEmailClick(null);
 
         /// <summary>
-        /// The cast to HotKey is needed so overload resolution picks the HotKey overload of 슥
-        /// rather than the parameterless one used by OnMenuCommandA.
+        /// The watch settings (theme) window, which OnMenuCommandA opens too.
         /// </summary>
         private void OpenThemeWindow(object parameter) => MenuWatchEliteClick(null);
 

@@ -346,7 +346,7 @@ namespace CommonFrontEnd.ViewModel
         {
             get
             {
-                return 슾싋 ?? (슾싋 = new RelayCommand(i => InstructionScreen(_hotKey)));
+                return 슾싋 ?? (슾싋 = new RelayCommand(i => InstructionScreen()));
             }
         }
         public void InstructionScreen()

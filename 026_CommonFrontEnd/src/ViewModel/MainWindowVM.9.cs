@@ -31,6 +31,8 @@ using FastOrderEntryWindowVM = CommonFrontEnd.ViewModel.FastOrderEntryViewModel;
 namespace CommonFrontEnd.ViewModel
 {
     using SocketConnection = CommonFrontEnd.SharedMemories.SIngletonClass;
+    // The market watch window (the namespace MarketWatch has the same name).
+    using MarketWatch = CommonFrontEnd.View.Touchline.MarketWatch;
     public sealed partial class MainWindowVM : BaseViewModel, INotifyPropertyChanged
 
     {

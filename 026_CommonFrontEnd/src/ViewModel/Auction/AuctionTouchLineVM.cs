@@ -7,7 +7,7 @@ namespace CommonFrontEnd.ViewModel.Auction
     /// The auction touchline: one row per auction scrip, its equity LTP and premium/discount kept
     /// current from the broadcast by the main window and the offer entry.
     /// </summary>
-    public class AuctionTouchLineVM : BaseViewModel
+    public partial class AuctionTouchLineVM : BaseViewModel
     {
         private static AuctionTouchLineVM instance;
         private bool addinItermediateButtonEnabled = true;

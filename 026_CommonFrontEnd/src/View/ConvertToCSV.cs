@@ -1,3 +1,5 @@
+using CommonFrontEnd.ViewModel;
+
 namespace CommonFrontEnd.View
 {
     /// <summary>
@@ -5,5 +7,10 @@ namespace CommonFrontEnd.View
     /// </summary>
     public partial class ConvertToCSV : System.Windows.Window
     {
+        public ConvertToCSV()
+        {
+            InitializeComponent();
+            DataContext = ConvertToCSVVM.GetInstance;
+        }
     }
 }

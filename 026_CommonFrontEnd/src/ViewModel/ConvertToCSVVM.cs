@@ -15,6 +15,8 @@ using Application = System.Windows.Application;
 
 namespace CommonFrontEnd.ViewModel
 {
+    // The login session (MarketWatch.Shared.SessionData) read under another name.
+    using SocketData = MarketWatch.Shared.SessionData;
     /// <summary>
     /// View model for the file picker and CSV export window. It is a singleton, and the file list
     /// is static, so every user of the class shares it.

@@ -34,6 +34,9 @@ namespace CommonFrontEnd.ViewModel
     using ChangePassword = CommonFrontEnd.View.Login.ChangePassword;
     // The login session (MarketWatch.Shared.SessionData) read under another name.
     using Globals = MarketWatch.Shared.SessionData;
+    // The change-password windows' view models, whose reply text is cleared on opening.
+    using ChangePasswordTextBox = CommonFrontEnd.ViewModel.Login.ChangePasswordViewModel;
+    using ChangePasswordBowTextBox = CommonFrontEnd.ViewModel.Login.SwitchpasswordViewModel;
     /// <summary>
     /// Class refers to the Viewmodel for Login
     /// </summary>
@@ -526,7 +529,7 @@ namespace CommonFrontEnd.ViewModel
             if (loginScreen != null)
             {
                 loginScreen.Focus();
-                loginScreen.Password_OldBox.Focus();
+                loginScreen.pwdOldPassword.Focus();
                 loginScreen.Owner = Application.Current.MainWindow;
                 loginScreen.Show();
             }
@@ -535,7 +538,7 @@ namespace CommonFrontEnd.ViewModel
                 loginScreen = new ChangePassword();
                 loginScreen.Owner = Application.Current.MainWindow;
                 loginScreen.Activate();
-                loginScreen.Password_OldBox.Focus();
+                loginScreen.pwdOldPassword.Focus();
                 loginScreen.Show();
             }
             CommonFunctions.RemoveFromWindowsDict(loginScreen?.Name);

@@ -1,5 +1,6 @@
 using CommonFrontEnd.Common;
 using CommonFrontEnd.ViewModel;
+using CommonFrontEnd.ViewModel.CorporateAction;
 using System.ComponentModel;
 using System.Windows;
 

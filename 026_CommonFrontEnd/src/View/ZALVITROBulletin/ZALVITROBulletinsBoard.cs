@@ -1,6 +1,7 @@
 using System;
 using System.Windows;
 using System.Windows.Input;
+using CommonFrontEnd.ViewModel;
 
 namespace CommonFrontEnd.View.ZALVITROBulletin
 {

@@ -1345,7 +1345,7 @@ namespace CommonFrontEnd.ViewModel.Admin
                             // the whole file out of the master.
                             if (CommonFunctions.ErrorCollection.Count == 0)
                             {
-                                Order.BatchErrorWindowVM.TotalCount = tempstoreCoo.Count;
+                                BatchErrorWindowVM.TotalCount = tempstoreCoo.Count;
                                 var temp = new CommonFrontEnd.View.Order.BatchErrorWindow();
                                 temp.Title = CF.ClientMasterInEror;
                                 temp.Owner = Application.Current.Windows.OfType<ClientMaster>().FirstOrDefault();
@@ -1356,7 +1356,7 @@ namespace CommonFrontEnd.ViewModel.Admin
                             }
                             else
                             {
-                                Order.BatchErrorWindowVM.TotalCount = tempstoreCoo.Count;
+                                BatchErrorWindowVM.TotalCount = tempstoreCoo.Count;
                                 var temp = new CommonFrontEnd.View.Order.BatchErrorWindow();
                                 temp.Title = CF.ClientMasterInEror;
                                 temp.Owner = Application.Current.Windows.OfType<ClientMaster>().FirstOrDefault();
@@ -1803,7 +1803,7 @@ namespace CommonFrontEnd.ViewModel.Admin
                     {
                         // TotalCount is the number of data lines read, including lines that
                         // failed.
-                        Order.BatchErrorWindowVM.TotalCount = lineNo;
+                        BatchErrorWindowVM.TotalCount = lineNo;
                         var temp = new CommonFrontEnd.View.Order.BatchErrorWindow();
                         temp.Title = CF.ClientMasterInEror;
                         temp.Owner = Application.Current.Windows.OfType<ClientMaster>().FirstOrDefault();
@@ -1815,7 +1815,7 @@ namespace CommonFrontEnd.ViewModel.Admin
                     }
                     else
                     {
-                        Order.BatchErrorWindowVM.TotalCount = lineNo;
+                        BatchErrorWindowVM.TotalCount = lineNo;
                         var temp = new CommonFrontEnd.View.Order.BatchErrorWindow();
                         temp.Title = CF.ClientMasterInEror;
                         temp.Owner = Application.Current.Windows.OfType<ClientMaster>().FirstOrDefault();

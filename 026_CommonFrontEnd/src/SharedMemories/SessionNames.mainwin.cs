@@ -1,0 +1,7 @@
+namespace CommonFrontEnd.Utility
+{
+    // The login session read under the name the option calculator uses.
+    public class ClientDetails : SharedMemories.SIngletonClass
+    {
+    }
+}

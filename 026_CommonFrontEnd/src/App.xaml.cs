@@ -14,10 +14,39 @@ namespace CommonFrontEnd
         protected override void OnStartup(StartupEventArgs e)
         {
             base.OnStartup(e);
+            AddResources();
             MemoryManager.OnLogonReplyReceived = MainWindowVM.MemoryManager_OnLogonReplyReceived;
             MainWindow = new MainWindow();
             MainWindow.Show();
             MainWindowVM.GetInstance.LoginScreenClick(null);
+        }
+
+        /// <summary>
+        /// The application resources the screens read: the menus' visibility after login, the
+        /// order windows' side colours (the same texts the order view models set), the web apps
+        /// address and the order checks' texts.
+        /// </summary>
+        private void AddResources()
+        {
+            Resources["Local_FalseVisiblemenu"] = Common.ConstantMessages.Visible;
+            Resources["Local_FalseVisibleBow"] = Common.ConstantMessages.Visible;
+            Resources["Local_NormalBuyColor"] = b.wn.싪쌘();
+            Resources["Local_NormalSellColor"] = b.wn.싪슧();
+            Resources["Local_FastBuyColor"] = b.wn.싪쌘();
+            Resources["Local_FastSellColor"] = b.wn.싪슧();
+            Resources["Local_AriesDLL"] = "http://127.0.0.1/";
+            Resources["LTPConfirmationMsg"] = "LTP confirmation message";
+            Resources["LTPCnfCap"] = "LTP confirmation";
+            Resources["LTPConfLevel"] = "LTP confirmation level {0}";
+            Resources["slContinue"] = " Continue?";
+            Resources["slWrongSplitQty"] = "Wrong split quantity";
+            Resources["slWrongScrip"] = "Wrong scrip";
+            Resources["slWrongQty"] = "Wrong quantity";
+            Resources["slWrongBuySell"] = "Wrong buy/sell";
+            Resources["slBOWLogin"] = "BOW login";
+            Resources["_OrdTrdLabel"] = "Order trade label";
+            Resources["MesVldCap"] = "Validation";
+            Resources["MesErrCap"] = "Error";
         }
     }
 }

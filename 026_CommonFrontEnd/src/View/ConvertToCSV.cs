@@ -11,6 +11,7 @@ namespace CommonFrontEnd.View
         {
             InitializeComponent();
             DataContext = ConvertToCSVVM.GetInstance;
+            FilesGrid.ItemsSource = ConvertToCSVVM.ExtStorage;
         }
     }
 }

@@ -405,9 +405,9 @@ namespace CommonFrontEnd.ViewModel
                             BasketOrderEntry.Activate();
                             BasketOrderEntry.Show();
                         }
-                        // Keyboard focus is moved to the default element of the basket window
+                        // Keyboard focus is moved to the basket window's first field (the basket)
                         // every time, whether the window was reopened or newly created.
-                        if (BasketOrderEntry != null) BasketOrderEntry.DefaultFocusElement.Focus();
+                        if (BasketOrderEntry != null) BasketOrderEntry.basketComboBox.Focus();
                         CommonFunctions.AddInWindowsDict(BasketOrderEntry);
                     }
                     else

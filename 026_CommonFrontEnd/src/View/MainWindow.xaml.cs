@@ -29,6 +29,8 @@ namespace CommonFrontEnd.View
            
             InitializeComponent();
             DataContext = MainWindowVM.GetInstance;
+            // The windows hand the focus back to the main window through this delegate when they close.
+            MainWindowVM.FocusOnMainWindow = () => { Activate(); Focus(); };
 
 
 

@@ -69,7 +69,7 @@ namespace CommonFrontEnd.ViewModel
         public void ScripInfoLookOut(long scripCode)
         {
             ScripMasterAll scrip;
-            bool spread = MasterSharedMemory.objScripMasterDictAll.TryGetValue(scripCode, out scrip) && scrip.statergyID > 0;
+            bool spread = MasterSharedMemory.objScripMasterDictAll.TryGetValue(scripCode, out scrip) && scrip.statergyID != -1;
             LoadScrip(scripCode, spread);
         }
 

@@ -99,6 +99,7 @@ namespace Finisar.SQLite
         public SQLiteCommand() { }
         public SQLiteCommand(string commandText) { CommandText = commandText; }
         public SQLiteCommand(string commandText, SQLiteConnection connection) { CommandText = commandText; Connection = connection; }
+        public SQLiteCommand(SQLiteConnection connection) { Connection = connection; }
 
         public override string CommandText { get { return inner.CommandText; } set { inner.CommandText = value; } }
         public override int CommandTimeout { get { return inner.CommandTimeout; } set { inner.CommandTimeout = value; } }

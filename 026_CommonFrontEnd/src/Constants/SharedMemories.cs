@@ -146,7 +146,7 @@ namespace CommonFrontEnd.SharedMemories
     public static class ConstValues
     {
         public const int NoMemory = 1;
-        public const string THAI_CULTURE = "THAI_CULTURE";
+        public const string THAI_CULTURE = "th-TH";
     }
 
     /// <summary>

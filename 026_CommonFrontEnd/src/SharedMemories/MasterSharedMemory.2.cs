@@ -487,7 +487,7 @@ namespace CommonFrontEnd.SharedMemories
                         }
                         if (SIngletonClass.GETInstance.IsLoggedIN && SIngletonClass.GETInstance.Role.ToUpper() == RoleNames.Trader)
                         {
-                            SaveUserClientEntitlementsInLocalDB();
+                            SaveClientEntitlementsToAdmin();
                         }
 
                         //Reading Scrip Master in memory

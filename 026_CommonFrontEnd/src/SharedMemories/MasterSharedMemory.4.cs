@@ -59,7 +59,7 @@ namespace CommonFrontEnd.SharedMemories
                 
                 // Traders are written in TraderID order and clients in ClientID order, so the same
                 // data always gives the same file. Scrips are written in dictionary order.
-                foreach (TraderEntitlementModel trader in objTraderEntitlementDictBase.Values.OrderBy(x => x.TraderID))
+                foreach (TraderEntitlementModel trader in objTraderEntitlementDictBase.Values.OrderBy(x => x.TraderIdSort))
                 {
                     char[] temp1 = trader.Branch.PadRight(30, '\0').ToCharArray();
                     binWriter.Write(temp1);
@@ -930,7 +930,7 @@ namespace CommonFrontEnd.SharedMemories
                     binReader.Close();
                 }
 
-                싦싥?.Close();
+                fileStream?.Close();
             }
         }
     }

@@ -554,7 +554,7 @@ namespace CommonFrontEnd.SharedMemories
                                 // The data rows are pipe-delimited and trimmed. Column 0 must
                                 // parse as an int key, and column 1 is stored as the price text.
                                 string[] result = SegmentCollection[i].Split('|');
-                                result = TrimArray(result);
+                                result = CommonFunctions.TrimIfStartsOrEnds(result);
                                 // The first price for a key wins.
                                 if (!iniClosePriceDict.ContainsKey(Convert.ToInt32(result[0])))
                                 {

@@ -529,7 +529,7 @@ namespace CommonFrontEnd.SharedMemories
 
                             string[] linefields = Lines[row].Split('|');
 
-                            linefields = ProperCase(linefields);
+                            linefields = TrimIfStartsOrEnds(linefields);
 
                             objCPCodeDerivative.ParticipantId = linefields[0];
                             objCPCodeDerivative.ParticipantName = linefields[1];
@@ -605,7 +605,7 @@ namespace CommonFrontEnd.SharedMemories
 
                             string[] linefields = Lines[row].Split('|');
 
-                            linefields = ProperCase(linefields);
+                            linefields = TrimIfStartsOrEnds(linefields);
 
                             objCPCodeCurrency.ParticipantId = linefields[0];
                             objCPCodeCurrency.ParticipantName = linefields[1];

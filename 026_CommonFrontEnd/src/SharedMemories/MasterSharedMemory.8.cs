@@ -164,7 +164,7 @@ namespace CommonFrontEnd.SharedMemories
                     // check only avoids building an unused object.
                     if (!BroadcastMasterMemory.objScripGroupData.ContainsKey(objScripMasterBase.ScripCode))
                     {
-                        ScripDataInfo objScripDataInfo = new ScripDataInfo();
+                        BroadcastReceiver.ScripDataInfo objScripDataInfo = new BroadcastReceiver.ScripDataInfo();
 
                         objScripDataInfo.ScripCode = objScripMasterBase.ScripCode;
 
@@ -514,7 +514,7 @@ namespace CommonFrontEnd.SharedMemories
 
                         if (!BroadcastMasterMemory.objScripGroupData.ContainsKey(nseScripDetails.ScripCode))
                         {
-                            ScripDataInfo objScripDataInfo = new ScripDataInfo();
+                            BroadcastReceiver.ScripDataInfo objScripDataInfo = new BroadcastReceiver.ScripDataInfo();
 
                             objScripDataInfo.ScripCode = nseScripDetails.ScripCode;
 
@@ -692,7 +692,7 @@ namespace CommonFrontEnd.SharedMemories
                             CPCodeCurrency cpCodeEqTempDic = new CPCodeCurrency();
 
                             string[] strFieldArrayDetail = objLinesArr[i].Split('|');
-                            strFieldArrayDetail = Replaceforspace(strFieldArrayDetail);
+                            strFieldArrayDetail = CommonFunctions.TrimIfStartsOrEnds(strFieldArrayDetail);
 
                             cpCodeEqTempDic.ParticipantId = strFieldArrayDetail[0];
                             cpCodeEqTempDic.ParticipantName = strFieldArrayDetail[1];
@@ -771,7 +771,7 @@ namespace CommonFrontEnd.SharedMemories
                             CPCodeCommodity cpCodeEqTempDic = new CPCodeCommodity();
 
                             string[] strFieldArrayDetail = objLinesArr[i].Split('|');
-                            strFieldArrayDetail = Replaceforspace(strFieldArrayDetail);
+                            strFieldArrayDetail = CommonFunctions.TrimIfStartsOrEnds(strFieldArrayDetail);
 
                             cpCodeEqTempDic.ParticipantId = strFieldArrayDetail[0];
                             cpCodeEqTempDic.ParticipantName = strFieldArrayDetail[1];

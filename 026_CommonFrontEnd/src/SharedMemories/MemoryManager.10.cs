@@ -95,7 +95,7 @@ namespace CommonFrontEnd.SharedMemories
                     existingWindow.Activate();
                     existingWindow.Owner = Application.Current.MainWindow;
                     CommonFunctions.GetWindowsLocation(existingWindow);
-                    existingWindow.AT_TouchlineGrid.PreviewKeyDown += new KeyEventHandler(AuctionTouchLineVM.DataGrid_PreviewPageUpDown);
+                    existingWindow.dgAuctionTouchLine.PreviewKeyDown += new KeyEventHandler(AuctionTouchLineVM.DataGrid_PreviewPageUpDown);
                     existingWindow.Show();
                 }
                 else
@@ -125,7 +125,7 @@ namespace CommonFrontEnd.SharedMemories
                         if (firsttime == true)
                         {
 
-                            CommonFunctions.SubscribeDatagridKeyEvents(existingWindow.dgAuctionPending, existingWindow.btnAmend, existingWindow.tblAmend, null, null, null);
+                            CommonFunctions.SubscribeDatagridKeyEvents(existingWindow.dgData, existingWindow.btnAmend, existingWindow.tblAmend, null, null, null);
                             AuctionPendingVM.GetInstance.SetColumnProfiling();
 
                             AuctionPendingVM.LoadColumnProfiling += AuctionPendingVM.GetInstance.SetColumnProfiling;

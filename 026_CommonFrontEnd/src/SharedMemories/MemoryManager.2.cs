@@ -323,7 +323,7 @@ namespace CommonFrontEnd.SharedMemories
                 model.Duration = Ums.Duration == 0 ? string.Empty : Ums.Duration.ToString();
                 model.Interval = Ums.Interval == 0 ? string.Empty : Ums.Interval.ToString();
                 model.MaxVolume = Ums.MaxVolume == 0 ? Constants.QUESTION_MARK : Ums.MaxVolume.ToString();
-                model.ConditionPrice = CommonFunctions.RoundDoubleVal(Ums.ConditionPrice, 2);
+                model.ConditionPrice = CommonFunctions.RoundDoubleVal(Ums.ConditionPrice, 2).ToString();
                 model.MemberID = Ums.BoltMember;
                 model.TraderID = Ums.BoltTrader;
                 model.ISIN = Ums.ISIN;
@@ -465,7 +465,7 @@ namespace CommonFrontEnd.SharedMemories
                         // TraderID -1 makes the display id show the member alone.
                         if (model.AUDFlag == Constants.APOSTROPHE_CHAR)
                         {
-                            DealerTraderModel dealer = MainWindowVM.GetInstance.TraderMemory.Values.Where(x => x.UserMemberId == Ums.SourceMember && x.MembersType == Constants.NSE_ID_B).FirstOrDefault();
+                            DealerTraderModel dealer = MainWindowVM.GetInstance.TraderMemory.Values.Where(x => x.UserMemberId == Ums.InstMember && x.MembersType == Constants.NSE_ID_B).FirstOrDefault();
                             if (dealer != null)
                             {
                                 model.TraderID = -1;

@@ -65,7 +65,7 @@ namespace CommonFrontEnd.SharedMemories
                 // sender ID instead. This overwrites any names found by the packed key above.
                 if (bufferData.BoltTrader == -1)
                 {
-                    var TraderdeatailItem = MainWindowVM.GetInstance.TraderMemory.Values.Where(W => W.SenderID == bufferData.BoltSender).FirstOrDefault();
+                    var TraderdeatailItem = MainWindowVM.GetInstance.TraderMemory.Values.Where(W => W.SenderID == bufferData.BoltMember).FirstOrDefault();
 
                     if (TraderdeatailItem != null)
                     {

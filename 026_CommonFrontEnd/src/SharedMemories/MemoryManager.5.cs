@@ -26,7 +26,7 @@ namespace CommonFrontEnd.SharedMemories
         {
             if (item != null && item.InstructionTradeList != null && item.InstructionTradeList.Any())
             {
-                foreach (var data in item.InstructionTradeList)
+                foreach (EInstituteInstructionTradeDetails data in item.InstructionTradeList)
                 {
                     InstitutionInstructionTradeModel model = new InstitutionInstructionTradeModel();
                     model.SplitInstructionID = (data.SplitInstructionID);

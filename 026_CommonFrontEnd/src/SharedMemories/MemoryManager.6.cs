@@ -61,13 +61,13 @@ namespace CommonFrontEnd.SharedMemories
                     parentInstruction.ConditionPrice = CommonFunctions.Format(currentParent.ConditionPrice, 2);
                     parentInstruction.ParentInstructionID = currentParent.ParentInstructionID;
                     // A '1' maps to MTL, and every other character maps to LTM.
-                    parentInstruction.PriceCondition = currentParent.PriceCondition == '1' ? PriceConditionType.MTL : PriceConditionType.LTM;
+                    parentInstruction.PriceCondition = currentParent.PriceCondition == "1" ? PriceConditionType.MTL : PriceConditionType.LTM;
                     parentInstruction.BuyOrSell = currentParent.BuyOrSell;
                     parentInstruction.Account = currentParent.Account;
 
                     parentInstruction.Remarks = currentParent.Remarks;
                     parentInstruction.InternalRemarks = currentParent.Reason2;
-                    parentInstruction.IsDeleted = currentParent.IsDeleted == 'Y';
+                    parentInstruction.IsDeleted = currentParent.IsDeleted == "Y";
                     parentInstruction.LastUpdated = currentParent.InstructionTimeStamp;
                     parentInstruction.CreatedMemberBy = currentParent.CreatedMemberBy;
                     parentInstruction.CreatedTraderBy = currentParent.CreatedTraderBy;
@@ -198,15 +198,15 @@ namespace CommonFrontEnd.SharedMemories
                     // A SplitInstructionID below zero marks a parent row and one above zero marks
                     // a split. An add or update row whose ID is exactly 0 matches neither branch,
                     // so it gets no status here.
-                    if (currentParent.AUDFlag == 'A' && currentParent.SplitInstructionID < 0)
+                    if (currentParent.AUDFlag == "A" && currentParent.SplitInstructionID < 0)
                         parentInstruction.InstructionStatus = InstructionStatus.NA.ToString();
-                    else if (currentParent.AUDFlag == 'A' && currentParent.SplitInstructionID > 0)
+                    else if (currentParent.AUDFlag == "A" && currentParent.SplitInstructionID > 0)
                         parentInstruction.InstructionStatus = InstructionStatus.SA.ToString();
-                    else if (currentParent.AUDFlag == 'U' && currentParent.SplitInstructionID < 0)
+                    else if (currentParent.AUDFlag == "U" && currentParent.SplitInstructionID < 0)
                         parentInstruction.InstructionStatus = InstructionStatus.NU.ToString();
-                    else if (currentParent.AUDFlag == 'U' && currentParent.SplitInstructionID > 0)
+                    else if (currentParent.AUDFlag == "U" && currentParent.SplitInstructionID > 0)
                         parentInstruction.InstructionStatus = InstructionStatus.SU.ToString();
-                    else if (currentParent.AUDFlag == 'D')
+                    else if (currentParent.AUDFlag == "D")
                     {
                         // Resetting here keeps one deleted parent's split total from leaking into
                         // the next deleted parent in the same batch.
@@ -258,7 +258,7 @@ namespace CommonFrontEnd.SharedMemories
                         LastParentPendQty = Convert.ToInt64(parentInstruction.PendingQuantity);
                         LastParentQty = currentParent.Quantity;
                     }
-                    if (currentParent.AUDFlag == 'D' && currentParent.SplitInstructionID < 0)
+                    if (currentParent.AUDFlag == "D" && currentParent.SplitInstructionID < 0)
                     {
                         parentInstruction.PendingQuantity = "0";
                         // This flag outlives the current record. A later BYBROKER split deletion

@@ -278,7 +278,7 @@ namespace CommonFrontEnd.SharedMemories
                 // Subscribes to prices for the scrip only when the parent instruction window is
                 // open. The master subscribe lookup indexes by scrip code and expects an entry to
                 // exist.
-                BowProcessor.Subscribe_ZALVITRO_NSE_Scrip_INST(unsubscribeindex: false, parentInstructionModel);
+                BowProcessor.Subscribe_ZALVITRO_NSE_Scrip_INST(iterateMemory: false, parentInstructionModel);
                 // The scrip code is read back from ParentInstructionMemory, so callers must store
                 // the model before calling this method.
                 SubscribeList.SubscribeScrip objSubscribeScrip = SubscribeList.SubscribeScripMemory.objMasterSubscribeScrip[(int)Convert.ToInt64(MainWindowVM.GetInstance.ParentInstructionMemory[parentInstructionModel.ParentInstructionID].ScripCode)];
@@ -315,13 +315,13 @@ namespace CommonFrontEnd.SharedMemories
             if (message != null)
             {
                 int num = message.NoOfRecords;
-                if (global::슥.싫.슽신 == null)
+                if (ParentInstructionVM.SchemeWiseParentMemory == null)
                 {
-                    global::슥.싫.슽신 = new Dictionary<string, ParentInstructionModel>();
+                    ParentInstructionVM.SchemeWiseParentMemory = new Dictionary<string, ParentInstructionModel>();
                 }
-                if (global::슥.싓.슧십 == null)
+                if (SplitInstructionVM.SchemeWiseSplitMemory == null)
                 {
-                    global::슥.싓.슧십 = new Dictionary<string, MainInstructionModel>();
+                    SplitInstructionVM.SchemeWiseSplitMemory = new Dictionary<string, MainInstructionModel>();
                 }
                 for (int i = 0; i < num; i++)
                 {
@@ -345,9 +345,9 @@ namespace CommonFrontEnd.SharedMemories
                             // key already exists. A duplicate row therefore counts twice.
                             MainWindowVM.GetInstance.ParentInstructionMemory[parentInstructionModel.ParentInstructionID].ParentTotalSchemeQuantity1 = MainWindowVM.GetInstance.ParentInstructionMemory[parentInstructionModel.ParentInstructionID].ParentTotalSchemeQuantity1 + Convert.ToInt64(place.AllocatedQuantity);
                         }
-                        if (!global::슥.싫.슽신.ContainsKey(key))
+                        if (!ParentInstructionVM.SchemeWiseParentMemory.ContainsKey(key))
                         {
-                            global::슥.싫.슽신.Add(key, parentInstructionModel);
+                            ParentInstructionVM.SchemeWiseParentMemory.Add(key, parentInstructionModel);
                         }
                         global::슥.슫.싟(parentInstructionModel, b.wn.싁싷(), b.wn.싁싀());
                         continue;
@@ -375,14 +375,14 @@ namespace CommonFrontEnd.SharedMemories
                         string key2 = mainInstructionModel.ParentInstructionID.ToString() + b.wn.쌢슮() + mainInstructionModel.SchemeName;
                         // This indexer throws if the scheme row for this parent and scheme was not
                         // loaded earlier. Scheme rows must come before their split rows.
-                        global::슥.싫.슽신[key2].SchemewiseSplitAssignedQuantity = global::슥.싫.슽신[key2].SchemewiseSplitAssignedQuantity + Convert.ToInt64(mainInstructionModel.Assignedqty);
+                        ParentInstructionVM.SchemeWiseParentMemory[key2].SchemewiseSplitAssignedQuantity = ParentInstructionVM.SchemeWiseParentMemory[key2].SchemewiseSplitAssignedQuantity + Convert.ToInt64(mainInstructionModel.Assignedqty);
                     }
                     string key3 = mainInstructionModel.ParentInstructionID.ToString() + b.wn.쌢슮() + mainInstructionModel.SchemeName + b.wn.쌢슮() + mainInstructionModel.SplitInstructionID.ToString();
                     // Duplicate split keys keep the first model, but the totals above have already
                     // been incremented.
-                    if (!global::슥.싓.슧십.ContainsKey(key3))
+                    if (!SplitInstructionVM.SchemeWiseSplitMemory.ContainsKey(key3))
                     {
-                        global::슥.싓.슧십.Add(key3, mainInstructionModel);
+                        SplitInstructionVM.SchemeWiseSplitMemory.Add(key3, mainInstructionModel);
                     }
                     global::슥.슫.싟(mainInstructionModel, b.wn.싁싷(), b.wn.싁싀());
                 }

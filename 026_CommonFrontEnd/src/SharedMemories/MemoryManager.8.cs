@@ -69,7 +69,7 @@ namespace CommonFrontEnd.SharedMemories
                         splitinstructionrecieved.DisclosedQuantity = SplitInstrdetails.DisclosedQuantity.ToString();
                         splitinstructionrecieved.Duration = SplitInstrdetails.Duration.ToString();
                         splitinstructionrecieved.Interval = SplitInstrdetails.Interval.ToString();
-                        splitinstructionrecieved.Price = CommonFunctions.GetCorrectPriceString(SplitInstrdetails.ConditionPrice, priceDescriptor, SplitInstrdetails.ScripCode);
+                        splitinstructionrecieved.Price = CommonFunctions.GetCorrectPriceString(SplitInstrdetails.ConditionPrice, priceDescriptor);
                         // The raw condition price is an integer scaled by 10^priceDescriptor. For
                         // example, 123450 with a descriptor of 2 gives 1234.50. The string form on
                         // the line above is built from the same inputs.
@@ -787,7 +787,7 @@ namespace CommonFrontEnd.SharedMemories
                             }
                             // One log line is written for each group that gets through the routing
                             // above. Groups that return early or are skipped are not logged here.
-                            CommonFunctions.LogMessage(Constants.MessageStrings.MemoryManagerLogFileName + splitinstructionrecieved.LastUpdateInDateTimeFormat + FrontEndConstants.Member_Trader_Seprator + MainWindowVM.GetInstance.InstMemberCode + FrontEndConstants.Member_Trader_Seprator + MainWindowVM.GetInstance.InstTraderCode, Constants.Logfile + MainWindowVM.LogFileDate + ".txt", Constants.WS_Log_FilePath);
+                            CommonFunctions.LogMessage(Constants.MessageStrings.MemoryManagerLogFileName + splitinstructionrecieved.LastUpdateInDateTimeFormat + FrontEndConstants.Member_Trader_Seprator + MainWindowVM.InstMemberCode + FrontEndConstants.Member_Trader_Seprator + MainWindowVM.InstTraderCode, Constants.Logfile + MainWindowVM.LogFileDate + ".txt", Constants.WS_Log_FilePath);
                         }
                         #endregion Split Details rquest end
                     }

@@ -111,11 +111,11 @@ namespace CommonFrontEnd.SharedMemories
         /// This returns true when the split instruction should stay shown as active. An unknown
         /// split instruction ID returns false and changes nothing.
         /// </summary>
-        private static bool AddIntradyOrders(SplitInstructionDetailsUMSGrp objSplitInstDetailsUMSGrp, InstructionStatus internalStatus)
+        private static bool IsValidForModify(SplitInstructionDetailsUMSGrp objSplitInstDetailsUMSGrp, InstructionStatus internalStatus)
         {
             if (CommonFrontEnd.ViewModel.MainWindowVM.GetInstance.InstructionMemory.ContainsKey(objSplitInstDetailsUMSGrp.SplitInstructionID))
             {
-                if (internalStatus == InstructionStatus.Modified && objSplitInstDetailsUMSGrp.AUDFlag == Convert.ToInt32(CommonMessages.IntradaySplitTransMOdify))
+                if (internalStatus == InstructionStatus.Modified && objSplitInstDetailsUMSGrp.AUDFlag == Convert.ToString(CommonMessages.IntradaySplitTransMOdify))
                 {
                     // A negative incremental quantity on a modify is treated like a cancel and
                     // deactivates the instruction. Zero or more keeps it active.
@@ -130,7 +130,7 @@ namespace CommonFrontEnd.SharedMemories
                         return true;
                     }
                 }
-                else if (internalStatus == InstructionStatus.Modified && objSplitInstDetailsUMSGrp.AUDFlag == Convert.ToInt32(CommonMessages.IntradaySplitTransCancel))
+                else if (internalStatus == InstructionStatus.Modified && objSplitInstDetailsUMSGrp.AUDFlag == Convert.ToString(CommonMessages.IntradaySplitTransCancel))
                 {
                     CommonFrontEnd.ViewModel.MainWindowVM.GetInstance.InstructionMemory[objSplitInstDetailsUMSGrp.SplitInstructionID].IsInstructionActive = false;
                     return false;

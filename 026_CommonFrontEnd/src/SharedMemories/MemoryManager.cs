@@ -441,7 +441,7 @@ namespace CommonFrontEnd.SharedMemories
                         {
                             // Uncompressed portfolio replies are left out of the reply queue.
                             // Every other reply is queued whole, header included.
-                            if (!(new int[] { (int)MessageTypes.S_PORTFOLIO_RESP })
+                            if (!(new int[] { (int)CommonFrontEnd.MessageTypes.S_PORTFOLIO_RESP })
                                     .Any(x => x == nInstMsgType))
                             {
                                 // Other threads also use the reply queue, so enqueueing is done

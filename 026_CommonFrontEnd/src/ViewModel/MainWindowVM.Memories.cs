@@ -12,13 +12,13 @@ namespace CommonFrontEnd.ViewModel
     /// </summary>
     public sealed partial class MainWindowVM
     {
-        public Dictionary<int, DealerTraderModel> DealerMemory { get; } = new Dictionary<int, DealerTraderModel>();
-        public Dictionary<int, DealerTraderModel> TraderMemory { get; } = new Dictionary<int, DealerTraderModel>();
+        public Dictionary<int, DealerTraderModel> DealerMemory { get; set; } = new Dictionary<int, DealerTraderModel>();
+        public Dictionary<int, DealerTraderModel> TraderMemory { get; set; } = new Dictionary<int, DealerTraderModel>();
         public Dictionary<long, BrokerEmpanelmentModel> BrokerEmpanelmentMemory { get; set; } = new Dictionary<long, BrokerEmpanelmentModel>();
         public List<int> MappedDealersTraders { get; } = new List<int>();
         public Dictionary<int, string> InstMemberDealerInstruction { get; } = new Dictionary<int, string>();
 
-        public Dictionary<int, ParentInstructionModel> ParentInstructionMemory { get; } = new Dictionary<int, ParentInstructionModel>();
+        public Dictionary<int, ParentInstructionModel> ParentInstructionMemory { get; set; } = new Dictionary<int, ParentInstructionModel>();
         public Dictionary<int, MainInstructionModel> SplitInstructionMemory { get; } = new Dictionary<int, MainInstructionModel>();
         public Dictionary<int, MainInstructionModel> InstructionMemory { get; } = new Dictionary<int, MainInstructionModel>();
         public Dictionary<int, MainInstructionModel> AcknowledgeInstructionMemory { get; } = new Dictionary<int, MainInstructionModel>();
@@ -29,7 +29,7 @@ namespace CommonFrontEnd.ViewModel
         public Dictionary<string, InstitutionInstructionTradeModel> InstructionTradeMemory { get; } = new Dictionary<string, InstitutionInstructionTradeModel>();
         public Dictionary<string, OTPositionModel> OtherTerminalPositionDictionary { get; } = new Dictionary<string, OTPositionModel>();
 
-        public List<int> OrderSlicingInstructionIdentifiers { get; } = new List<int>();
+        public System.Collections.ObjectModel.ObservableCollection<int> OrderSlicingInstructionIdentifiers { get; set; } = new System.Collections.ObjectModel.ObservableCollection<int>();
         public Dictionary<int, string> TimeBasedOrderSlicingIDMemory { get; } = new Dictionary<int, string>();
         public Dictionary<string, OrderModel> TimeBasedOrderSlicingDetailMemory { get; } = new Dictionary<string, OrderModel>();
         public int TimeBasedSlicingNormalOrderCounter { get; set; }

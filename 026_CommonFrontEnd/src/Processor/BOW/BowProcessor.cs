@@ -41,6 +41,8 @@ namespace CommonFrontEnd.Processor.BOW
     using AppInfo = MarketWatch.Shared.SessionData;
     // The back-office change password window's reply, read under another name.
     using StaticData = CommonFrontEnd.ViewModel.Login.SwitchpasswordViewModel;
+    // The order entry view model, whose segment list the back-office login extends, read under another name.
+    using ScripListViewTemplate_VM = CommonFrontEnd.ViewModel.Order.OrderEntryVM;
     public class BowProcessor
     {
         //Global Variable for BOW Socket logon and send message Request

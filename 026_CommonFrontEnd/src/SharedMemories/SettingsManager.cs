@@ -23,6 +23,9 @@ namespace CommonFrontEnd.SharedMemories
         static internal string UserOrderSettingsINIPath { get; set; }
 
         static private string FileName { get; set; }
+
+        /// <summary>Whether the login screen may send its request again: set once a logon reply has been handled.</summary>
+        public static bool isSubmitEnable { get; set; } = true;
         public static void Initialize()
         {
             try

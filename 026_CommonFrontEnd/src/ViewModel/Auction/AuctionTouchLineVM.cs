@@ -29,5 +29,18 @@ namespace CommonFrontEnd.ViewModel.Auction
             get { return addinItermediateButtonEnabled; }
             set { addinItermediateButtonEnabled = value; NotifyPropertyChanged(nameof(AddinItermediateButtonEnabled)); }
         }
+
+        /// <summary>
+        /// Page Up and Page Down are left to the grid, which pages its rows; the row it lands on is
+        /// then kept as the selected row.
+        /// </summary>
+        public static void DataGrid_PreviewPageUpDown(object sender, System.Windows.Input.KeyEventArgs e)
+        {
+            System.Windows.Controls.DataGrid grid = sender as System.Windows.Controls.DataGrid;
+            if (grid == null || (e.Key != System.Windows.Input.Key.PageUp && e.Key != System.Windows.Input.Key.PageDown))
+                return;
+            e.Handled = false;
+            grid.Dispatcher.BeginInvoke(new System.Action(() => GetInstance.dgIndex = grid.SelectedIndex), System.Windows.Threading.DispatcherPriority.Input);
+        }
     }
 }

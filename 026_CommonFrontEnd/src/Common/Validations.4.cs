@@ -1015,7 +1015,7 @@ namespace CommonFrontEnd.Common
                     MessageCategory = Strings.strMsgBox;
                     result = false;
                 }
-                else if (CommonFrontEnd.ViewModel.MainWindowVM.AuctionMaster.Values.Any(x => x.ScripID.Trim().ToUpper() == scripID.Trim().ToUpper()) == false)
+                else if (CommonFrontEnd.ViewModel.MainWindowVM.AuctionMaster.Values.Any(x => x.ScripId_ca.Trim().ToUpper() == scripID.Trim().ToUpper()) == false)
                 {
                     ErrorMessage = Strings.ValidScripId;
                     MessageCategory = Strings.strMsgBox;

@@ -21,6 +21,13 @@ namespace CommonFrontEnd.Global
         public const string CUSTOMIZECOLUMNFILE_INI = "CustomizeColumn.ini";
         public const string Admin_filename = "AdminTrade.dat";
 
+        /// <summary>The screen ids that an order carries for the screens its reply goes back to (the time-based slices are sent as 19).</summary>
+        public enum ScreenId
+        {
+            TimeBasedSlicing_WindowId = 19,
+            ATP_WindowId = 20
+        }
+
         public const string USERACCESS = "UserAccess";
         public const string USERID = "UserId";
         public const string TERMINALID = "TerminalId";

@@ -30,6 +30,13 @@ namespace CommonFrontEnd.SharedMemories
         public int IndexCodeSub { get => _indexCodeSub; set => _indexCodeSub = value; }
         public int ScripCodeSyb { get => _scripCodeSyb; set => _scripCodeSyb = value; }
         public long NoOfShares { get => _noOfShares; set => _noOfShares = value; }
+        // The instrument's own fields, which the market watch's indices tab reads: its decimals, its
+        // instrument (index or other), its indicative scrip code, its expiry and its security id.
+        public int DecimalLocatorSyb { get; set; }
+        public int InstrumentId { get; set; }
+        public string IndicativeScripCodeSyb { get; set; } = string.Empty;
+        public long ExpiryDate1Syb { get; set; }
+        public long SecurityIDSyb { get; set; }
 
     }
     /// <summary>

@@ -106,6 +106,8 @@ namespace CommonFrontEnd.SharedMemories
             }
         }
         public string ScreenName { get; set; }
+        /// <summary>The control (grid) of the screen that the column belongs to; empty for the screen's only grid.</summary>
+        public string ControlName { get; set; }
         public string FieldName { get; set; }
         public Int16 DefaultColumns { get; set; }
         public Int16 FEColumns { get; set; }

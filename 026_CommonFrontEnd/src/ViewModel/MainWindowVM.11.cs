@@ -146,7 +146,7 @@ namespace CommonFrontEnd.ViewModel
                     // When the queue is empty the thread sleeps 500 ms before checking again.
                     if (SubscribeList.SubscribeScripMemory.SubscribeScripQueue.Count > 0)
                     {
-                        BroadCstProcessQueue.BroadCstProcessQueueModel objBroadCast;
+                        ScripDetails objBroadCast;
                         _ = SubscribeList.SubscribeScripMemory.SubscribeScripQueue.TryDequeue(out objBroadCast);
 
                         // Entries that fail to dequeue, or carry a scrip code of zero or less, are
@@ -223,7 +223,7 @@ namespace CommonFrontEnd.ViewModel
                                             // Pending auction orders for the same scrip are
                                             // refreshed from the raw broadcast, not the merged
                                             // record.
-                                            if (AuctionPendingVM.GetInstance.AuctionPendingCollection.Any(auction => auction.ScripId_ZalvitroToken_NseToken.ToString() == objBroadCast.ScripCode_l.ToString()))
+                                            if (AuctionPendingVM.GetInstance.AuctionPendingCollection.Any(auction => auction.ScripCode_l == objBroadCast.ScripCode_l.ToString()))
                                             {
                                                 AuctionPendingVM.GetInstance.Update_PENDING_PORT(objBroadCast);
                                             }

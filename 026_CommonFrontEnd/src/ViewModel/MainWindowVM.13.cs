@@ -161,12 +161,12 @@ public sealed partial class MainWindowVM : BaseViewModel, INotifyPropertyChanged
         {
             // Snapshot prices are stored scaled by 100. For example, a stored 6543210 displays as
             // 65432.10.
-            싥슷 = (Convert.ToDouble(MarketWatch.broadCastSnap[RoleInformationDetails.GETInstance.SensexTokenNo].IndexValue) / Math.Pow(10, 2));
+            싥슷 = (Convert.ToDouble(IndexCloseMemory.iniIdxClosePriceDict[RoleInformationDetails.GETInstance.SensexTokenNo].IndexValue) / Math.Pow(10, 2));
             // IndicatorPrevClose equal to 1 means an indicative close is present. Any other value
             // shows the close as 0, which later switches the close fields to the null text.
-            if (MarketWatch.broadCastSnap[RoleInformationDetails.GETInstance.SensexTokenNo].IndicatorPrevClose == 1)
+            if (IndexCloseMemory.iniIdxClosePriceDict[RoleInformationDetails.GETInstance.SensexTokenNo].IndicatorPrevClose == 1)
             {
-                싥쌌 = (Convert.ToDouble(MarketWatch.broadCastSnap[RoleInformationDetails.GETInstance.SensexTokenNo].IndicativeClose) / Math.Pow(10, 2));
+                싥쌌 = (Convert.ToDouble(IndexCloseMemory.iniIdxClosePriceDict[RoleInformationDetails.GETInstance.SensexTokenNo].IndicativeClose) / Math.Pow(10, 2));
             }
             else
             {
@@ -177,7 +177,7 @@ public sealed partial class MainWindowVM : BaseViewModel, INotifyPropertyChanged
             // With no indicative close, the previous close comes from the tick (scaled by 100).
             // Otherwise it comes from the INI lookup. A previous close of 0 forces the change to 0
             // rather than showing the raw current value.
-            if (MarketWatch.broadCastSnap[RoleInformationDetails.GETInstance.SensexTokenNo].IndicatorPrevClose == 0)
+            if (IndexCloseMemory.iniIdxClosePriceDict[RoleInformationDetails.GETInstance.SensexTokenNo].IndicatorPrevClose == 0)
             {
                 싥싼 = Convert.ToDouble(obj.PreviousIndexClose / Math.Pow(10, 2));
                 if (싥싼 != 0)
@@ -189,13 +189,13 @@ public sealed partial class MainWindowVM : BaseViewModel, INotifyPropertyChanged
             }
             else
             {
-                싥싼 = FindClosePriceFromINI(MarketWatch.broadCastSnap[RoleInformationDetails.GETInstance.SensexTokenNo].IndexCode);
+                싥싼 = FindClosePriceFromINI(IndexCloseMemory.iniIdxClosePriceDict[RoleInformationDetails.GETInstance.SensexTokenNo].IndexCode);
                 if (싥싼 != 0)
                     싥슸 = 싥슷 - 싥싼;
                 else
                     싥슸 = 0;
             }
-            if (MarketWatch.broadCastSnap[RoleInformationDetails.GETInstance.SensexTokenNo].IndicatorPrevClose == 1)
+            if (IndexCloseMemory.iniIdxClosePriceDict[RoleInformationDetails.GETInstance.SensexTokenNo].IndicatorPrevClose == 1)
             {
 
                 if (싥싼 != 0 && 싥쌌 != 0)
@@ -263,9 +263,9 @@ public sealed partial class MainWindowVM : BaseViewModel, INotifyPropertyChanged
         }
         else if (obj.IndexCode == RoleInformationDetails.GETInstance.BankexTokenNo)
         {
-            if (MarketWatch.broadCastSnap[RoleInformationDetails.GETInstance.BankexTokenNo].IndicatorPrevClose == 1)
+            if (IndexCloseMemory.iniIdxClosePriceDict[RoleInformationDetails.GETInstance.BankexTokenNo].IndicatorPrevClose == 1)
             {
-                싥쌍 = (Convert.ToDouble(MarketWatch.broadCastSnap[RoleInformationDetails.GETInstance.BankexTokenNo].IndicativeClose) / Math.Pow(10, 2));
+                싥쌍 = (Convert.ToDouble(IndexCloseMemory.iniIdxClosePriceDict[RoleInformationDetails.GETInstance.BankexTokenNo].IndicativeClose) / Math.Pow(10, 2));
             }
             else
             {
@@ -274,13 +274,13 @@ public sealed partial class MainWindowVM : BaseViewModel, INotifyPropertyChanged
 
             // Unlike the index-code-1 branch, a tick previous close is used here when
             // IndicatorPrevClose is 1, and the INI value is used otherwise.
-            if (MarketWatch.broadCastSnap[RoleInformationDetails.GETInstance.BankexTokenNo].IndicatorPrevClose == 1)
+            if (IndexCloseMemory.iniIdxClosePriceDict[RoleInformationDetails.GETInstance.BankexTokenNo].IndicatorPrevClose == 1)
             {
                 싥스 = Convert.ToDouble(obj.PreviousIndexClose / Math.Pow(10, 2));
             }
             else
             {
-                싥스 = FindClosePriceFromINI(MarketWatch.broadCastSnap[RoleInformationDetails.GETInstance.BankexTokenNo].IndexCode);
+                싥스 = FindClosePriceFromINI(IndexCloseMemory.iniIdxClosePriceDict[RoleInformationDetails.GETInstance.BankexTokenNo].IndexCode);
             }
             // Only the close change is computed for this index. No current value or live change is
             // set here.

@@ -28,6 +28,10 @@ using System.ComponentModel;
 using System.Reflection;
 // The order entry view model, read under the name of its normal window.
 using NormalOrderVM = CommonFrontEnd.ViewModel.Order.OrderEntryVM;
+// The admin OTP window, opened to unblock a trader by OTP.
+using OTPUnblock = CommonFrontEnd.View.Mobile.AdminOTP;
+// The fast order entry's view model, which holds the fast order entry's shared state.
+using FOESharedMemory = CommonFrontEnd.ViewModel.FastOrderEntryViewModel;
 
 #endregion Using Directives
 

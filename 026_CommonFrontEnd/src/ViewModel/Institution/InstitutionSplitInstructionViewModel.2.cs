@@ -151,7 +151,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                 if (CommonFrontEnd.SharedMemories.MasterSharedMemory.objMastertxtDictBaseZALVITRO != null)
                 {
                     ScripIdList = CommonFrontEnd.SharedMemories.MasterSharedMemory.objCommonDictMap.Values
-                        .Cast<CommonDictMap>().Select(x => x.ScripId).ToList();
+                        .Cast<CommonDictMap>().Select(x => x.ScripId_str).ToList();
                 }
             }
         }

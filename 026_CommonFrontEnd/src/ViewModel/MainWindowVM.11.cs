@@ -146,7 +146,7 @@ namespace CommonFrontEnd.ViewModel
                     // When the queue is empty the thread sleeps 500 ms before checking again.
                     if (SubscribeList.SubscribeScripMemory.SubscribeScripQueue.Count > 0)
                     {
-                        BroadCstProcessQueue.BroadCstProcessQueueModel objBroadCast;
+                        ScripDetails objBroadCast;
                         _ = SubscribeList.SubscribeScripMemory.SubscribeScripQueue.TryDequeue(out objBroadCast);
 
                         // Entries that fail to dequeue, or carry a scrip code of zero or less, are

@@ -42,8 +42,10 @@ namespace CommonFrontEnd.Processor.INST
     public static class ConstantValues
     {
         public const string defaultValue = "Default value";
-        public const string allocationStr = "allocationStr";
-        public const string parentAllocationStr = "parentAllocationStr";
+        // The allocation screen names itself and reads the reply's status through the string
+        // table; the processor compares against the same entries.
+        public static readonly string allocationStr = b.wn.싎슱();
+        public static readonly string parentAllocationStr = b.wn.쌃싀();
     }
 
     /// <summary>

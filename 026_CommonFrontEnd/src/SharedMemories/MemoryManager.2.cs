@@ -254,7 +254,7 @@ namespace CommonFrontEnd.SharedMemories
             InsAllocationUMS.TargetTrader = -1;
             InsAllocationUMS.SplitInstructionID = -1;
             InsAllocationUMS.ParentInstructionID = -1;
-            INSTAuthenticationProcessor.ProcessInstAllocationPDRequest(InsAllocationUMS);
+            INSTAuthenticationProcessor.ProcessInstitueParentAllocationRequest(InsAllocationUMS);
         }
 
         /// <summary>
@@ -538,23 +538,23 @@ namespace CommonFrontEnd.SharedMemories
 
                     var SplitinfoShow = Application.Current.Windows.OfType<SplitInfoDetails>().FirstOrDefault();
                     SplitInfoDetailsVM.GetInstance.SplitInfoFirstLastTradeTime(model.SplitInstructionID);
-                    AllocationSplitInfoVM.SplitAllocationWindow = Application.Current.Windows.OfType<Splitallocation>().FirstOrDefault();
-                    if (AllocationSplitInfoVM.SplitAllocationWindow != null && AllocationSplitInfoVM.SplitAllocationWindow.IsVisible)
+                    SplitAllocationVM.SplitAllocationWindow = Application.Current.Windows.OfType<Splitallocation>().FirstOrDefault();
+                    if (SplitAllocationVM.SplitAllocationWindow != null && SplitAllocationVM.SplitAllocationWindow.IsVisible)
                     {
                         // The SplitInstructionMemory indexer throws KeyNotFoundException if the
                         // split id is not loaded.
-                        if (AllocationSplitInfoVM.GetInstance.ParentID == MainWindowVM.GetInstance.SplitInstructionMemory[Ums.SplitInstructionID].ParentInstructionID.ToString())
-                            AllocationInfoVM.GetInstance.UpdateBalance();
+                        if (SplitAllocationVM.GetInstance.ParentID == MainWindowVM.GetInstance.SplitInstructionMemory[Ums.SplitInstructionID].ParentInstructionID.ToString())
+                            SplitAllocationVM.GetInstance.OnLoad();
                     }
-                    AllocationInfoVM.AllocationWindow = Application.Current.Windows.OfType<AllocationScreen>().FirstOrDefault();
-                    if (AllocationInfoVM.AllocationWindow != null && AllocationInfoVM.AllocationWindow.IsVisible)
+                    global::슥.AllocationViewModel.AllocationWindow = Application.Current.Windows.OfType<AllocationScreen>().FirstOrDefault();
+                    if (global::슥.AllocationViewModel.AllocationWindow != null && global::슥.AllocationViewModel.AllocationWindow.IsVisible)
                     {
                         // Traded quantity is copied only when the open allocation screen shows
                         // this split's parent.
-                        if (MainWindowVM.GetInstance.ParentInstructionMemory != null && MainWindowVM.GetInstance.ParentInstructionMemory.ContainsKey(AllocationInfoVM.GetInstance.ParentInstructionID))
+                        if (MainWindowVM.GetInstance.ParentInstructionMemory != null && MainWindowVM.GetInstance.ParentInstructionMemory.ContainsKey(global::슥.AllocationViewModel.GetInstance.ParentInstructionID))
                         {
-                            if (AllocationInfoVM.GetInstance.ParentInstructionID == MainWindowVM.GetInstance.SplitInstructionMemory[Ums.SplitInstructionID].ParentInstructionID)
-                                AllocationInfoVM.GetInstance.TradedQuantity = MainWindowVM.GetInstance.ParentInstructionMemory[AllocationInfoVM.GetInstance.ParentInstructionID].TradedQuantity;
+                            if (global::슥.AllocationViewModel.GetInstance.ParentInstructionID == MainWindowVM.GetInstance.SplitInstructionMemory[Ums.SplitInstructionID].ParentInstructionID)
+                                global::슥.AllocationViewModel.GetInstance.TradedQuantity = MainWindowVM.GetInstance.ParentInstructionMemory[global::슥.AllocationViewModel.GetInstance.ParentInstructionID].TradedQuantity;
                         }
 
                     }

@@ -154,12 +154,12 @@ namespace CommonFrontEnd.SharedMemories
                 // The expected split count and SplitCountRecords each go down by one but never
                 // below zero. The continue skips all memory, enquiry and screen updates for this
                 // item.
-                if (!SplitEODTracker.IsSplitEODCompleted && splitinstdata.IsOnlineUMS == Constants.CheckBoxString.C_STATIC_Y)
+                if (!global::슥.SplitHelper.IsSplitEODCompleted && splitinstdata.IsOnlineUMS == Constants.CheckBoxString.C_STATIC_Y)
                 {
-                    SplitEODTracker.SplitSkipCount_i++;
-                    if (SplitListViewModel.GetInstance.SplitListCount > 0)
+                    global::슥.SplitHelper.SplitSkipCount_i++;
+                    if (PersonalDownloadVM.GetInstance.SplitListCount > 0)
                     {
-                        SplitListViewModel.GetInstance.SplitListCount -=  1;
+                        PersonalDownloadVM.GetInstance.SplitListCount -=  1;
                     }
                     if (SplitCountRecords > 0)
                         SplitCountRecords--;
@@ -680,23 +680,23 @@ namespace CommonFrontEnd.SharedMemories
 
                 // The allocation view is looked up again on every item and stored on the view
                 // model. A hidden window is ignored.
-                SplitallocationVM.SplitallocationView = Application.Current.Windows.OfType<Splitallocation>().FirstOrDefault();
-                if (SplitallocationVM.SplitallocationView != null && SplitallocationVM.SplitallocationView.IsVisible)
+                SplitAllocationVM.SplitAllocationWindow = Application.Current.Windows.OfType<Splitallocation>().FirstOrDefault();
+                if (SplitAllocationVM.SplitAllocationWindow != null && SplitAllocationVM.SplitAllocationWindow.IsVisible)
                 {
                     // The screen's ParentID is kept as text, so it is compared with the parent ID
                     // in its string form.
-                    if (SplitallocationVM.GetInstance.ParentID == MainWindowVM.GetInstance.SplitInstructionMemory[bufferData.SplitInstructionID].ParentInstructionID.ToString())
-                        AllocationScreenVM.GetInstance.UpdateSplitListFromGetMemory();
+                    if (SplitAllocationVM.GetInstance.ParentID == MainWindowVM.GetInstance.SplitInstructionMemory[bufferData.SplitInstructionID].ParentInstructionID.ToString())
+                        SplitAllocationVM.GetInstance.OnLoad();
                 }
-                AllocationScreenVM.AllocationScreenView = Application.Current.Windows.OfType<AllocationScreen>().FirstOrDefault();
-                if (AllocationScreenVM.AllocationScreenView != null && AllocationScreenVM.AllocationScreenView.IsVisible)
+                global::슥.AllocationViewModel.AllocationWindow = Application.Current.Windows.OfType<AllocationScreen>().FirstOrDefault();
+                if (global::슥.AllocationViewModel.AllocationWindow != null && global::슥.AllocationViewModel.AllocationWindow.IsVisible)
                 {
-                    if (MainWindowVM.GetInstance.ParentInstructionMemory != null && MainWindowVM.GetInstance.ParentInstructionMemory.ContainsKey(AllocationScreenVM.GetInstance.ParentInstructionID))
+                    if (MainWindowVM.GetInstance.ParentInstructionMemory != null && MainWindowVM.GetInstance.ParentInstructionMemory.ContainsKey(global::슥.AllocationViewModel.GetInstance.ParentInstructionID))
                     {
                         // The traded quantity is copied only when the open allocation screen shows
                         // this split's parent and that parent exists in memory.
-                        if (AllocationScreenVM.GetInstance.ParentInstructionID == MainWindowVM.GetInstance.SplitInstructionMemory[bufferData.SplitInstructionID].ParentInstructionID)
-                            AllocationScreenVM.GetInstance.TradedQuantity = MainWindowVM.GetInstance.ParentInstructionMemory[AllocationScreenVM.GetInstance.ParentInstructionID].TradedQuantity;
+                        if (global::슥.AllocationViewModel.GetInstance.ParentInstructionID == MainWindowVM.GetInstance.SplitInstructionMemory[bufferData.SplitInstructionID].ParentInstructionID)
+                            global::슥.AllocationViewModel.GetInstance.TradedQuantity = MainWindowVM.GetInstance.ParentInstructionMemory[global::슥.AllocationViewModel.GetInstance.ParentInstructionID].TradedQuantity;
                     }
                 }
 

@@ -682,7 +682,7 @@ namespace CommonFrontEnd.SharedMemories
                 objInstituteTraderTradeRequest.ShortFiller2 = CommonFunctions.GetFirstOrLastTrade(SplitID, objInstituteTraderTradeRequest.Qty, 1);
 
                 INSTAuthenticationProcessor objInstitutionAuthenticationProcessor = new INSTAuthenticationProcessor();
-                objInstitutionAuthenticationProcessor.SendInstituteTraderTradeRequest(objInstituteTraderTradeRequest);
+                objInstitutionAuthenticationProcessor.ProcessInstTraderTradeRequest(objInstituteTraderTradeRequest);
             }
         }
 

@@ -9,6 +9,7 @@ using CommonFrontEnd.Model;
 using System.Linq;
 using CommonFrontEnd.View;
 using CommonFrontEnd.View.Institution;
+using CommonFrontEnd.ViewModel.Institution;
 using RecordSplitter;
 using System.Collections.Concurrent;
 using CommonFrontEnd.Model.Institution;
@@ -166,23 +167,23 @@ namespace CommonFrontEnd.SharedMemories
                         // ID is not in SplitInstructionMemory, so a trade for an unknown split
                         // stops the rest of the loop.
                         if (SplitAllocationVM.GetInstance.ParentID == MainWindowVM.GetInstance.SplitInstructionMemory[data.SplitInstructionID].ParentInstructionID.ToString())
-                            AllocationVM.GetInstance.OnLoad();
+                            SplitAllocationVM.GetInstance.OnLoad();
                     }
 
                     // split allocation only end
 
                     // intitution allocation only start
 
-                    AllocationVM.AllocationScreenWindow = Application.Current.Windows.OfType<AllocationScreen>().FirstOrDefault();
-                    if (AllocationVM.AllocationScreenWindow != null && AllocationVM.AllocationScreenWindow.IsVisible)
+                    global::슥.AllocationViewModel.AllocationWindow = Application.Current.Windows.OfType<AllocationScreen>().FirstOrDefault();
+                    if (global::슥.AllocationViewModel.AllocationWindow != null && global::슥.AllocationViewModel.AllocationWindow.IsVisible)
                     {
-                        if ((MainWindowVM.GetInstance.ParentInstructionMemory != null) && MainWindowVM.GetInstance.ParentInstructionMemory.ContainsKey(AllocationVM.GetInstance.ParentInstructionID))
+                        if ((MainWindowVM.GetInstance.ParentInstructionMemory != null) && MainWindowVM.GetInstance.ParentInstructionMemory.ContainsKey(global::슥.AllocationViewModel.GetInstance.ParentInstructionID))
                         {
                             // Only the open allocation screen's traded quantity is copied from the
                             // parent; this happens after UpdateInstructionsFromTrade, so it
                             // reflects the new trade.
-                            if ((AllocationVM.GetInstance.ParentInstructionID == MainWindowVM.GetInstance.SplitInstructionMemory[data.SplitInstructionID].ParentInstructionID))
-                                AllocationVM.GetInstance.TradedQuantity = MainWindowVM.GetInstance.ParentInstructionMemory[AllocationVM.GetInstance.ParentInstructionID].TradedQuantity;
+                            if ((global::슥.AllocationViewModel.GetInstance.ParentInstructionID == MainWindowVM.GetInstance.SplitInstructionMemory[data.SplitInstructionID].ParentInstructionID))
+                                global::슥.AllocationViewModel.GetInstance.TradedQuantity = MainWindowVM.GetInstance.ParentInstructionMemory[global::슥.AllocationViewModel.GetInstance.ParentInstructionID].TradedQuantity;
                         }
                     }
                     // intitution allocation only end

@@ -7,6 +7,7 @@ using static CommonFrontEnd.Common.Enumerations;
 using CommonFrontEnd.Model.ETIMessageStructure;
 using CommonFrontEnd.Model.Institution;
 using CommonFrontEnd.Processor.BOW;
+using CommonFrontEnd.Processor.INST;
 using CommonFrontEnd.View.Institution;
 using CommonFrontEnd.ViewModel;
 using CommonFrontEnd.ViewModel.Institution;
@@ -22,7 +23,7 @@ namespace CommonFrontEnd.SharedMemories
                 int isOnlineUMS = message.IsOnlineUMS;
                 // The count is raised by the whole batch before any filtering. Skipped records are
                 // subtracted again inside the loop.
-                global::슥.싥.GetInstance.ParentListCount += num;
+                PersonalDownloadVM.GetInstance.ParentListCount += num;
                 if (MainWindowVM.GetInstance.ParentInstructionMemory == null)
                 {
                     MainWindowVM.GetInstance.ParentInstructionMemory = new Dictionary<int, ParentInstructionModel>();
@@ -120,9 +121,9 @@ namespace CommonFrontEnd.SharedMemories
                         // Every skipped online record was already counted into ParentListCount, so
                         // it is taken back out here. The guard keeps the count from going
                         // negative.
-                        if (global::슥.싥.GetInstance.ParentListCount > 0)
+                        if (PersonalDownloadVM.GetInstance.ParentListCount > 0)
                         {
-                            global::슥.싥 obj = global::슥.싥.GetInstance;
+                            PersonalDownloadVM obj = PersonalDownloadVM.GetInstance;
                             obj.ParentListCount--;
                         }
                     }
@@ -256,7 +257,7 @@ namespace CommonFrontEnd.SharedMemories
                         // Status is recomputed for both new and existing IDs, after memory has
                         // been updated.
                         CommonFunctions.UpdateParentStatusNew(parentInstructionModel.ParentInstructionID);
-                        global::슥.슫.슥(parentInstructionModel, b.wn.싎쌉(), b.wn.싁싷());
+                        INSTAuthenticationProcessor.GeneratetLogMessage(parentInstructionModel, b.wn.싎쌉(), b.wn.싁싷());
                     }
                     num2++;
                 }
@@ -315,13 +316,13 @@ namespace CommonFrontEnd.SharedMemories
             if (message != null)
             {
                 int num = message.NoOfRecords;
-                if (global::슥.싫.슽신 == null)
+                if (global::슥.AllocationViewModel.MergedInstructions == null)
                 {
-                    global::슥.싫.슽신 = new Dictionary<string, ParentInstructionModel>();
+                    global::슥.AllocationViewModel.MergedInstructions = new Dictionary<string, ParentInstructionModel>();
                 }
-                if (global::슥.싓.슧십 == null)
+                if (SplitAllocationVM.SchemeWiseSplitMemory == null)
                 {
-                    global::슥.싓.슧십 = new Dictionary<string, MainInstructionModel>();
+                    SplitAllocationVM.SchemeWiseSplitMemory = new Dictionary<string, MainInstructionModel>();
                 }
                 for (int i = 0; i < num; i++)
                 {
@@ -345,11 +346,11 @@ namespace CommonFrontEnd.SharedMemories
                             // key already exists. A duplicate row therefore counts twice.
                             MainWindowVM.GetInstance.ParentInstructionMemory[parentInstructionModel.ParentInstructionID].ParentTotalSchemeQuantity1 = MainWindowVM.GetInstance.ParentInstructionMemory[parentInstructionModel.ParentInstructionID].ParentTotalSchemeQuantity1 + Convert.ToInt64(place.AllocatedQuantity);
                         }
-                        if (!global::슥.싫.슽신.ContainsKey(key))
+                        if (!global::슥.AllocationViewModel.MergedInstructions.ContainsKey(key))
                         {
-                            global::슥.싫.슽신.Add(key, parentInstructionModel);
+                            global::슥.AllocationViewModel.MergedInstructions.Add(key, parentInstructionModel);
                         }
-                        global::슥.슫.싟(parentInstructionModel, b.wn.싁싷(), b.wn.싁싀());
+                        INSTAuthenticationProcessor.GenerateAllocationLogMessage(parentInstructionModel, b.wn.싁싷(), b.wn.싁싀());
                         continue;
                     }
                     MainInstructionModel mainInstructionModel = new MainInstructionModel
@@ -375,16 +376,16 @@ namespace CommonFrontEnd.SharedMemories
                         string key2 = mainInstructionModel.ParentInstructionID.ToString() + b.wn.쌢슮() + mainInstructionModel.SchemeName;
                         // This indexer throws if the scheme row for this parent and scheme was not
                         // loaded earlier. Scheme rows must come before their split rows.
-                        global::슥.싫.슽신[key2].SchemewiseSplitAssignedQuantity = global::슥.싫.슽신[key2].SchemewiseSplitAssignedQuantity + Convert.ToInt64(mainInstructionModel.Assignedqty);
+                        global::슥.AllocationViewModel.MergedInstructions[key2].SchemewiseSplitAssignedQuantity = global::슥.AllocationViewModel.MergedInstructions[key2].SchemewiseSplitAssignedQuantity + Convert.ToInt64(mainInstructionModel.Assignedqty);
                     }
                     string key3 = mainInstructionModel.ParentInstructionID.ToString() + b.wn.쌢슮() + mainInstructionModel.SchemeName + b.wn.쌢슮() + mainInstructionModel.SplitInstructionID.ToString();
                     // Duplicate split keys keep the first model, but the totals above have already
                     // been incremented.
-                    if (!global::슥.싓.슧십.ContainsKey(key3))
+                    if (!SplitAllocationVM.SchemeWiseSplitMemory.ContainsKey(key3))
                     {
-                        global::슥.싓.슧십.Add(key3, mainInstructionModel);
+                        SplitAllocationVM.SchemeWiseSplitMemory.Add(key3, mainInstructionModel);
                     }
-                    global::슥.슫.싟(mainInstructionModel, b.wn.싁싷(), b.wn.싁싀());
+                    INSTAuthenticationProcessor.GenerateAllocationLogMessage(mainInstructionModel, b.wn.싁싷(), b.wn.싁싀());
                 }
             }
         }

@@ -192,7 +192,7 @@ namespace CommonFrontEnd.SharedMemories
                         CommonFrontEnd.ViewModel.MainWindowVM.GetInstance.TraderMemory.Add(traderModel.Identifier, traderModel);
                         // The member count only rises when a new identifier is added, so a
                         // repeated download does not inflate it.
-                        DealerBrokerAdminProcessor.GetInstance.MemberListCount++;
+                        PersonalDownloadVM.GetInstance.MemberListCount++;
                     }
                     if (TWSInstructionModel.GETInstance.IsInstTerminal)
                     {
@@ -273,7 +273,7 @@ namespace CommonFrontEnd.SharedMemories
             // A target member and trader of -1 leave the request unscoped to any single target.
             objInstAdminRightsRequest.TargetMember = -1;
             objInstAdminRightsRequest.TargetTrader = -1;
-            INSTAuthenticationProcessor.SendRequestForUserNameDuplication(objInstAdminRightsRequest);
+            INSTAuthenticationProcessor.ProcessInstAdminRightsRequest(objInstAdminRightsRequest);
         }
 
         private static void UpdateDealersDict(EINSTPersonalDownloadUMSResponse objEINSTPersonalDownloadUMSResponse)
@@ -284,7 +284,7 @@ namespace CommonFrontEnd.SharedMemories
                 // The dealer list count goes up by every record in the message, including
                 // duplicates that are skipped below, while DealerCountRecords counts only newly
                 // added entries. The two can therefore differ.
-                DealerBrokerAdminProcessor.GetInstance.DealerListCount = DealerBrokerAdminProcessor.GetInstance.DealerListCount + noOfRecords;
+                PersonalDownloadVM.GetInstance.DealerListCount = PersonalDownloadVM.GetInstance.DealerListCount + noOfRecords;
                 if (CommonFrontEnd.ViewModel.MainWindowVM.GetInstance.DealerMemory == null)
                 {
                     CommonFrontEnd.ViewModel.MainWindowVM.GetInstance.DealerMemory = new Dictionary<int, DealerTraderModel>();

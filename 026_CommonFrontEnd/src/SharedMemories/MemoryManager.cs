@@ -498,7 +498,7 @@ namespace CommonFrontEnd.SharedMemories
                             // segment are always sent. Each trade sent adds one to the feed index.
                             if (Enumerations.Segment.Derivative.ToString() == oTradeUMS.Segment)
                             {
-                                if (HostTradeFeedWindowVM.GetInstance.derivativeChecked)
+                                if (CommonFrontEnd.ViewModel.Trade.TradeFeedSettingsVM.GetInstance.derivativeChecked)
                                 {
                                     SendTradeFeedUpdation(oTradeUMS);
                                     SendTradeFeedIndex++;
@@ -506,7 +506,7 @@ namespace CommonFrontEnd.SharedMemories
                             }
                             else if (Enumerations.Segment.Currency.ToString() == oTradeUMS.Segment)
                             {
-                                if (HostTradeFeedWindowVM.GetInstance.currencyChecked)
+                                if (CommonFrontEnd.ViewModel.Trade.TradeFeedSettingsVM.GetInstance.currencyChecked)
                                 {
                                     SendTradeFeedUpdation(oTradeUMS);
                                     SendTradeFeedIndex++;
@@ -514,7 +514,7 @@ namespace CommonFrontEnd.SharedMemories
                             }
                             else if (Enumerations.Segment.Commodity.ToString() == oTradeUMS.Segment)
                             {
-                                if (HostTradeFeedWindowVM.GetInstance.commodityChecked)
+                                if (CommonFrontEnd.ViewModel.Trade.TradeFeedSettingsVM.GetInstance.commodityChecked)
                                 {
                                     SendTradeFeedUpdation(oTradeUMS);
                                     SendTradeFeedIndex++;

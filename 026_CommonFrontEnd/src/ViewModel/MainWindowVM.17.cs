@@ -390,7 +390,7 @@ namespace CommonFrontEnd.ViewModel
             instpersonalrequxt.TargetTrader = -1;
             instpersonalrequxt.PDType = 2;
 
-            INSTAuthenticationProcessor.INSStefAuthenticationProcessor(instpersonalrequxt);
+            INSTAuthenticationProcessor.ProcessPersonalDownloadParentInstructionRequest(instpersonalrequxt);
         }
 
 
@@ -438,7 +438,7 @@ namespace CommonFrontEnd.ViewModel
             instpersonalrequxt.PDType = 2;
             instpersonalrequxt.ParentInstructionID = 0;
             instpersonalrequxt.SplitInstructionID = 0;
-            INSTAuthenticationProcessor.INSStefAuthenticationProcessor(instpersonalrequxt);
+            INSTAuthenticationProcessor.ProcessPersonalDownloadSplitInstructionRequest(instpersonalrequxt);
         }
 
         public void Window_Closing_Event(System.ComponentModel.CancelEventArgs e)

@@ -308,13 +308,13 @@ namespace CommonFrontEnd.ViewModel
                     // The window list is queried again right after Show to hand the new view to
                     // the split-allocation view model. The grid key events are subscribed only on
                     // the creation path, so reopening a live window does not subscribe them twice.
-                    SplitAllocationViewModel.SplitAllocationViewModel1 = (Application.Current.Windows).OfType<Splitallocation>().FirstOrDefault();
+                    SplitAllocationVM.SplitAllocationWindow = (Application.Current.Windows).OfType<Splitallocation>().FirstOrDefault();
                     // The lookup can return null if the window was closed during Show. In that
                     // case the key events are skipped.
-                    if (SplitAllocationViewModel.SplitAllocationViewModel1 != null)
+                    if (SplitAllocationVM.SplitAllocationWindow != null)
                     {
-                        CommonFunctions.SubscribeDatagridKeyEvents((DataGrid)SplitAllocationViewModel.SplitAllocationViewModel1
-                            .SplitAllocationrecords, SplitAllocationViewModel.SplitAllocationViewModel1.viewmodel, SplitAllocationViewModel.SplitAllocationViewModel1.parent,
+                        CommonFunctions.SubscribeDatagridKeyEvents((DataGrid)SplitAllocationVM.SplitAllocationWindow
+                            .SplitAllocationrecords, SplitAllocationVM.SplitAllocationWindow.viewmodel, SplitAllocationVM.SplitAllocationWindow.parent,
                             null, null, null);
                     }
                 }

@@ -392,20 +392,20 @@ namespace CommonFrontEnd.ViewModel
                 _InstSummaryInstructionReport.Focus();
                 _InstSummaryInstructionReport.GetWindowsLocation();
                 _InstSummaryInstructionReport.Show();                
-                InstSummaryInstructionReportVM.GetInstance.LoadInstructionSummary();
+                InstSummaryReportVM.GetInstance.OnRefreshBtnClick();
             }
             else
             {
                 _InstSummaryInstructionReport = new InstSummaryInstructionReport();
                 // The new view is handed to the static view-model before it is shown. This gives
                 // the report VM a reference to the live window when the summary loads.
-                InstSummaryInstructionReportVM.instSummaryInstructionReportView = _InstSummaryInstructionReport;
+                InstSummaryReportVM.objSummaryReport = _InstSummaryInstructionReport;
                 _InstSummaryInstructionReport.Owner = Application.Current.MainWindow;
                 _InstSummaryInstructionReport.Activate();
                 _InstSummaryInstructionReport.GetWindowsLocation();
                 _InstSummaryInstructionReport.Focus();
                 _InstSummaryInstructionReport.Show();
-                InstSummaryInstructionReportVM.GetInstance.LoadInstructionSummary();
+                InstSummaryReportVM.GetInstance.OnRefreshBtnClick();
             }
             _InstSummaryInstructionReport.AddInWindowsDict();            
         }

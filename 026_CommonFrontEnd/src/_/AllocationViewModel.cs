@@ -3,6 +3,7 @@ using CommonFrontEnd.Model.Institution;
 using CommonFrontEnd.Processor.INST;
 using CommonFrontEnd.SharedMemories;
 using CommonFrontEnd.View.Institution;
+using CommonFrontEnd.ViewModel.Institution;
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
@@ -1584,7 +1585,7 @@ namespace 슥
 
                 // The in-flight item in DummyParentAllocationDictionary is passed along with the
                 // status before the parent totals are changed.
-                슫.싟(MemoryManager.DummyParentAllocationDictionary, b.wn.싎싉() , b.wn.쌃쌅()); 
+                INSTAuthenticationProcessor.GenerateAllocationLogMessage(MemoryManager.DummyParentAllocationDictionary, b.wn.싎싉() , b.wn.쌃쌅()); 
                 
                 if (SplitInstructionList.Count > SubmitIndex)
                 {
@@ -1642,7 +1643,7 @@ namespace 슥
                         }
                         
                     }
-                    INSTAuthenticationProcessor.슥(SplitInstructionList[SubmitIndex],SelectedSplitInstruction,null,b.wn.싎슱());
+                    INSTAuthenticationProcessor.ProcessParentAllocationRequest(SplitInstructionList[SubmitIndex],SelectedSplitInstruction,null,b.wn.싎슱());
                 }
                 else if (SubmitIndex == SplitInstructionList.Count)
                 {
@@ -1664,7 +1665,7 @@ namespace 슥
                         // Child assignments for a deleted scheme are dropped locally before the
                         // delete is sent, not after the reply.
                         this.RemoveAssignments(DeleteList[0]);
-                        INSTAuthenticationProcessor.슥(DeleteList[0],SelectedSplitInstruction,null,b.wn.싎슱());                       
+                        INSTAuthenticationProcessor.ProcessParentAllocationRequest(DeleteList[0],SelectedSplitInstruction,null,b.wn.싎슱());                       
                     }
                     else
                     {
@@ -1708,7 +1709,7 @@ namespace 슥
                             }
                         }
                         this.RemoveAssignments(DeleteList[DeleteIndex]);
-                        INSTAuthenticationProcessor.슥(DeleteList[DeleteIndex], SelectedSplitInstruction, null, b.wn.싎슱());
+                        INSTAuthenticationProcessor.ProcessParentAllocationRequest(DeleteList[DeleteIndex], SelectedSplitInstruction, null, b.wn.싎슱());
                     }
                     else
                     {                        
@@ -1779,13 +1780,13 @@ namespace 슥
             int s_ID_count = this.LoadSplitIDs(ParentInstructionID);
             if (s_ID_count > 0)
             {
-                for (int i = 0; i < 싓.GetInstance.SplitIDList.Count; i++)
+                for (int i = 0; i < SplitAllocationVM.GetInstance.SplitIDList.Count; i++)
                 {
-                    string key = ParentInstructionID.ToString() + b.wn.쌢슮() + scheme + b.wn.쌢슮() + 싓.GetInstance.SplitIDList[i];
-                    if (싓.슧십.ContainsKey(key))
+                    string key = ParentInstructionID.ToString() + b.wn.쌢슮() + scheme + b.wn.쌢슮() + SplitAllocationVM.GetInstance.SplitIDList[i];
+                    if (SplitAllocationVM.SchemeWiseSplitMemory.ContainsKey(key))
                     {
-                        if (!string.IsNullOrEmpty(싓.슧십[key].Assignedqty) && !string.IsNullOrEmpty(assignedTotal)) assignedTotal = (Convert.ToInt64(assignedTotal) + Convert.ToInt64(싓.슧십[key].Assignedqty)).ToString();
-                        else if (string.IsNullOrEmpty(assignedTotal) && !string.IsNullOrEmpty(싓.슧십[key].Assignedqty)) assignedTotal = Convert.ToInt64(싓.슧십[key].Assignedqty).ToString();
+                        if (!string.IsNullOrEmpty(SplitAllocationVM.SchemeWiseSplitMemory[key].Assignedqty) && !string.IsNullOrEmpty(assignedTotal)) assignedTotal = (Convert.ToInt64(assignedTotal) + Convert.ToInt64(SplitAllocationVM.SchemeWiseSplitMemory[key].Assignedqty)).ToString();
+                        else if (string.IsNullOrEmpty(assignedTotal) && !string.IsNullOrEmpty(SplitAllocationVM.SchemeWiseSplitMemory[key].Assignedqty)) assignedTotal = Convert.ToInt64(SplitAllocationVM.SchemeWiseSplitMemory[key].Assignedqty).ToString();
                     }
                 }
             }
@@ -1800,12 +1801,12 @@ namespace 슥
             int s_ID_count = this.LoadSplitIDs(instruction.ParentInstructionID);
             if (s_ID_count > 0)
             {
-                for (int i = 0; i < 싓.GetInstance.SplitIDList.Count; i++)
+                for (int i = 0; i < SplitAllocationVM.GetInstance.SplitIDList.Count; i++)
                 {
-                    string key = instruction.ParentInstructionID.ToString() + b.wn.쌢슮() + instruction.SchemeName + b.wn.쌢슮() + 싓.GetInstance.SplitIDList[i];
-                    if (싓.슧십.ContainsKey(key))
+                    string key = instruction.ParentInstructionID.ToString() + b.wn.쌢슮() + instruction.SchemeName + b.wn.쌢슮() + SplitAllocationVM.GetInstance.SplitIDList[i];
+                    if (SplitAllocationVM.SchemeWiseSplitMemory.ContainsKey(key))
                     {
-                        싓.슧십.Remove(key);
+                        SplitAllocationVM.SchemeWiseSplitMemory.Remove(key);
                     }
                 }
             }
@@ -1821,12 +1822,12 @@ namespace 슥
             int ChildCount = this.LoadSplitIDs(SelectedSplitInstruction.ParentInstructionID);
             if (ChildCount > 0)
             {
-                for (int i = 0; i < 싓.GetInstance.SplitIDList.Count; i++)
+                for (int i = 0; i < SplitAllocationVM.GetInstance.SplitIDList.Count; i++)
                 {
-                    string checkmemory = SelectedSplitInstruction.ParentInstructionID.ToString() + b.wn.쌢슮() + SelectedSplitInstruction.SchemeName + b.wn.쌢슮() + 싓.GetInstance.SplitIDList[i];
-                    if (싓.슧십.ContainsKey(checkmemory))
+                    string checkmemory = SelectedSplitInstruction.ParentInstructionID.ToString() + b.wn.쌢슮() + SelectedSplitInstruction.SchemeName + b.wn.쌢슮() + SplitAllocationVM.GetInstance.SplitIDList[i];
+                    if (SplitAllocationVM.SchemeWiseSplitMemory.ContainsKey(checkmemory))
                     {
-                        if (!string.IsNullOrEmpty(싓.슧십[checkmemory].Assignedqty))
+                        if (!string.IsNullOrEmpty(SplitAllocationVM.SchemeWiseSplitMemory[checkmemory].Assignedqty))
                         {
                             MessageBoxResult r = System.Windows.MessageBox.Show(b.wn.쌂싌(), b.wn.싧쌐(), MessageBoxButton.YesNo, MessageBoxImage.Exclamation);
                             errorInstructionText = b.wn.쌂싏() + ParentInstructionID.ToString();
@@ -1893,15 +1894,15 @@ namespace 슥
 
         private void ReduceSplitAssignedQuantity()
         {
-            if (싓.GetInstance.SplitIDList.Count > 0)
+            if (SplitAllocationVM.GetInstance.SplitIDList.Count > 0)
             {
-                for (int i = 0; i < 싓.GetInstance.SplitIDList.Count; i++)
+                for (int i = 0; i < SplitAllocationVM.GetInstance.SplitIDList.Count; i++)
                 {
-                    string key = ParentInstructionID.ToString() + b.wn.쌢슮() + SchemeName + b.wn.쌢슮() + 싓.GetInstance.SplitIDList[i];
-                    int splitInstructionId = Convert.ToInt32(싓.GetInstance.SplitIDList[i]);
-                    if (싓.슧십.ContainsKey(key))
+                    string key = ParentInstructionID.ToString() + b.wn.쌢슮() + SchemeName + b.wn.쌢슮() + SplitAllocationVM.GetInstance.SplitIDList[i];
+                    int splitInstructionId = Convert.ToInt32(SplitAllocationVM.GetInstance.SplitIDList[i]);
+                    if (SplitAllocationVM.SchemeWiseSplitMemory.ContainsKey(key))
                     {
-                        CommonFrontEnd.ViewModel.MainWindowVM.GetInstance.SplitInstructionMemory[splitInstructionId].TotalSplitAssignedQty = CommonFrontEnd.ViewModel.MainWindowVM.GetInstance.SplitInstructionMemory[splitInstructionId].TotalSplitAssignedQty - Convert.ToInt32(싓.슧십[key].Assignedqty);
+                        CommonFrontEnd.ViewModel.MainWindowVM.GetInstance.SplitInstructionMemory[splitInstructionId].TotalSplitAssignedQty = CommonFrontEnd.ViewModel.MainWindowVM.GetInstance.SplitInstructionMemory[splitInstructionId].TotalSplitAssignedQty - Convert.ToInt32(SplitAllocationVM.SchemeWiseSplitMemory[key].Assignedqty);
                     }
                 }
             }
@@ -1919,10 +1920,10 @@ namespace 슥
                 if (this.LoadSplitIDs(ParentInstructionID) > 0)
                 {
                     CommonFrontEnd.ViewModel.MainWindowVM.GetInstance.SplitAllocation();
-                    싓.GetInstance.ParentID = ParentInstructionID.ToString();
+                    SplitAllocationVM.GetInstance.ParentID = ParentInstructionID.ToString();
                     this.LoadSchemeNames(SelectedSplitInstruction);
-                    if (reinitiate) 싓.GetInstance.싉();
-                    else 싓.GetInstance.싡();
+                    if (reinitiate) SplitAllocationVM.GetInstance.Reinitialize();
+                    else SplitAllocationVM.GetInstance.OnLoad();
                 }
                 else
                 {
@@ -1952,9 +1953,9 @@ namespace 슥
                 if (this.LoadSplitIDs(ParentInstructionID) > 0)
                 {
 
-                    싓.GetInstance.ParentID = ParentInstructionID.ToString();
+                    SplitAllocationVM.GetInstance.ParentID = ParentInstructionID.ToString();
                     this.LoadSchemeNames(SelectedSplitInstruction);
-                    싓.GetInstance.싡();
+                    SplitAllocationVM.GetInstance.OnLoad();
                 }
                 else
                 {
@@ -1985,7 +1986,7 @@ namespace 슥
         public int LoadSplitIDs(int parentId)
         {
             int count = 0;
-            싓.GetInstance.SplitIDList.Clear();
+            SplitAllocationVM.GetInstance.SplitIDList.Clear();
             if (CommonFrontEnd.ViewModel.MainWindowVM.GetInstance != null && CommonFrontEnd.ViewModel.MainWindowVM.GetInstance.SplitInstructionMemory != null)
             {
 
@@ -1996,7 +1997,7 @@ namespace 슥
                     if (splitInstruction.ParentInstructionID == parentId)
                     {
                         count++;
-                        싓.GetInstance.SplitIDList.Add(splitInstruction.SplitInstructionID.ToString());
+                        SplitAllocationVM.GetInstance.SplitIDList.Add(splitInstruction.SplitInstructionID.ToString());
                     }
                 }
             }
@@ -2009,34 +2010,34 @@ namespace 슥
         /// </summary>
         public void LoadSchemeNames(ParentInstructionModel selected)
         {
-            싓.GetInstance.SchemeNameList.Clear();
+            SplitAllocationVM.GetInstance.SchemeNameList.Clear();
             for (int i = 0; i < SplitInstructionList.Count; i++)
             {
-                싓.GetInstance.SchemeNameList.Add(SplitInstructionList[i].SchemeName);
+                SplitAllocationVM.GetInstance.SchemeNameList.Add(SplitInstructionList[i].SchemeName);
             }
-            if (싓.GetInstance.SchemeNameList.Count > 0)
+            if (SplitAllocationVM.GetInstance.SchemeNameList.Count > 0)
             {
                 if (selected != null)
                 {
                     if (!string.IsNullOrEmpty(selected.SchemeName))
                     {
-                        if (싓.GetInstance.SchemeNameList.Contains(selected.SchemeName))
+                        if (SplitAllocationVM.GetInstance.SchemeNameList.Contains(selected.SchemeName))
                         {
-                            싓.GetInstance.SelectedScheme = selected.SchemeName;
+                            SplitAllocationVM.GetInstance.SelectedScheme = selected.SchemeName;
                         }
                         else
                         {
-                            싓.GetInstance.SelectedScheme = 싓.GetInstance.SchemeNameList[0];
+                            SplitAllocationVM.GetInstance.SelectedScheme = SplitAllocationVM.GetInstance.SchemeNameList[0];
                         }
                     }
                     else
                     {
-                        싓.GetInstance.SelectedScheme = 싓.GetInstance.SchemeNameList[0];
+                        SplitAllocationVM.GetInstance.SelectedScheme = SplitAllocationVM.GetInstance.SchemeNameList[0];
                     }
                 }
                 else
                 {
-                    싓.GetInstance.SelectedScheme = 싓.GetInstance.SchemeNameList[0];
+                    SplitAllocationVM.GetInstance.SelectedScheme = SplitAllocationVM.GetInstance.SchemeNameList[0];
                 }
             }
         }
@@ -2052,7 +2053,7 @@ namespace 슥
             {
                 try
                 {
-                    쌓 submission = new 쌓();
+                    ParentInstructionModel submission = new ParentInstructionModel();
                     submission.ScripID = ScripID;
                     submission.BuyOrSell = BuyOrSell;
                     submission.ConditionPrice = ConditionPrice;
@@ -2088,7 +2089,7 @@ namespace 슥
                     // to index 0.
                     MergeCounter = 0;
                     SubmitIndex = 0;
-                    INSTAuthenticationProcessor.슥(SplitInstructionList[0], SelectedSplitInstruction, null, b.wn.싎슱());
+                    INSTAuthenticationProcessor.ProcessParentAllocationRequest(SplitInstructionList[0], SelectedSplitInstruction, null, b.wn.싎슱());
                 }
                 catch (Exception ex)
                 {
@@ -2105,7 +2106,7 @@ namespace 슥
             {
                 try
                 {
-                    쌓 submission = new 쌓();
+                    ParentInstructionModel submission = new ParentInstructionModel();
                     submission.ScripID = ScripID;
                     submission.BuyOrSell = BuyOrSell;
                     submission.ConditionPrice = ConditionPrice;
@@ -2138,7 +2139,7 @@ namespace 슥
                     for (int i = 0; i < DeleteList.Count; i++)
                     {
                         this.RemoveAssignments(DeleteList[i]);
-                        INSTAuthenticationProcessor.슥(DeleteList[i], SelectedSplitInstruction, null, b.wn.싎슱());
+                        INSTAuthenticationProcessor.ProcessParentAllocationRequest(DeleteList[i], SelectedSplitInstruction, null, b.wn.싎슱());
                     }
                 }
                 catch (Exception ex)

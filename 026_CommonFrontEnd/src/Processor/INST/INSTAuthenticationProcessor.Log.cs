@@ -6,8 +6,7 @@ using Newtonsoft.Json;
 
 namespace CommonFrontEnd.Processor.INST
 {
-    // The processor's flags read without their class name, its personal download requests of
-    // the instructions, and its log of the institution requests sent and replies received.
+    // The processor's flags read without their class name, and its log of the institution requests sent and replies received.
     public partial class INSTAuthenticationProcessor
     {
         public const string AUD_ACCEPT = "AUD_ACCEPT";
@@ -23,23 +22,9 @@ namespace CommonFrontEnd.Processor.INST
         }
 
         /// <summary>Logs a message with the instruction, trader or position it concerns.</summary>
-        private static void GeneratetLogMessage(object model, string message, string messageType, string logFileType = nameof(LogFileType.INST))
+        internal static void GeneratetLogMessage(object model, string message, string messageType, string logFileType = nameof(LogFileType.INST))
         {
             GeneratetLogMessage(message + "|" + JsonConvert.SerializeObject(model, LogSettings), messageType, logFileType);
-        }
-
-        /// <summary>Asks the gateway for the parent instructions (personal download).</summary>
-        public static void ProcessInstitutePersonalDownloadParentInstructionRequest(EInstitutePersonalDownloadParentInstructionRequest request)
-        {
-            request.LocalTimeStamp = ConstantValues.defaultValue;
-            SenderController.GetInstance.CheckAvailableMemory<EInstitutePersonalDownloadParentInstructionRequest>(request);
-        }
-
-        /// <summary>Asks the gateway for a split instruction's rows (personal download).</summary>
-        public static void ProcessInstitutePersonalDownloadSplitInstructionRequest(EInstitutePersonalDownloadSplitInstructionRequest request)
-        {
-            request.LocalTimeStamp = ConstantValues.defaultValue;
-            SenderController.GetInstance.CheckAvailableMemory<EInstitutePersonalDownloadSplitInstructionRequest>(request);
         }
 
         /// <summary>Shows the outcome of a dealer, trader or upload request to the user.</summary>
@@ -55,7 +40,7 @@ namespace CommonFrontEnd.Processor.INST
         }
 
         /// <summary>Logs an allocation request with the instruction it allocates.</summary>
-        private static void GenerateAllocationLogMessage(object model, string messageType, string message)
+        internal static void GenerateAllocationLogMessage(object model, string messageType, string message)
         {
             GeneratetLogMessage(model, message, messageType);
         }

@@ -249,10 +249,10 @@ namespace CommonFrontEnd.ViewModel.Institution
                 if (this.ValidateDeleteParent(SelectedParentInstruction))
                 {
                     MainWindowVM.GetInstance.Allocation();
-                    // The instruction is removed from price subscription twice, once by its id and
-                    // once by the model, because both overloads are called.
-                    PriceSubscription.GetInstance.RemoveChild(GetInstance.SelectedParentInstruction.ParentInstructionID);
-                    PriceSubscription.GetInstance.RemoveChild(GetInstance.SelectedParentInstruction);
+                    // The allocation screen lists the parent's scheme allocations, then takes the
+                    // parent's quantities (its balance is worked out from that list).
+                    global::슥.AllocationViewModel.GetInstance.RefreshSplitInstructionList(GetInstance.SelectedParentInstruction.ParentInstructionID);
+                    global::슥.AllocationViewModel.GetInstance.Initialize(GetInstance.SelectedParentInstruction);
                 }
             }
             else

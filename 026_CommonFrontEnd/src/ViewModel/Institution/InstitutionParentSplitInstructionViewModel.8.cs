@@ -529,7 +529,7 @@ namespace CommonFrontEnd.ViewModel.Institution
             EInstitutePersonalDownloadParentInstructionRequest.PDType = 1;
             EInstitutePersonalDownloadParentInstructionRequest.ParentInstructionID = SelectedParentInstruction.ParentInstructionID;
             IsParentInfoEnabled = false;
-            INSTAuthenticationProcessor.ProcessInstitutePersonalDownloadParentInstructionRequest(EInstitutePersonalDownloadParentInstructionRequest);
+            INSTAuthenticationProcessor.ProcessPersonalDownloadParentInstructionRequest(EInstitutePersonalDownloadParentInstructionRequest);
             // The old rows are cleared after the request is sent and before the window is shown.
             if (ParentInfoDetailsVM.ParentInfoList != null)
                 ParentInfoDetailsVM.ParentInfoList.Clear();
@@ -588,7 +588,7 @@ namespace CommonFrontEnd.ViewModel.Institution
             EInstitutePersonalDownloadSplitInstructionRequest.PDType = 1;
             EInstitutePersonalDownloadSplitInstructionRequest.ParentInstructionID = SelectedSplitInstruction.ParentInstructionID;
             EInstitutePersonalDownloadSplitInstructionRequest.SplitInstructionID = SelectedSplitInstruction.SplitInstructionID;
-            INSTAuthenticationProcessor.ProcessInstitutePersonalDownloadSplitInstructionRequest(EInstitutePersonalDownloadSplitInstructionRequest);
+            INSTAuthenticationProcessor.ProcessPersonalDownloadSplitInstructionRequest(EInstitutePersonalDownloadSplitInstructionRequest);
             if (SplitInfoDetailsVM.SplitInfoList != null)
                 SplitInfoDetailsVM.SplitInfoList.Clear();
 

@@ -410,8 +410,8 @@ namespace CommonFrontEnd.ViewModel.Institution
                             // This runs on every reply code, including non-zero ones, and indexes
                             // SplitInstructionMemory without a ContainsKey check. An unknown ID
                             // throws KeyNotFoundException.
-                            if (Splitallocation.GetInstance.ParentID == MainWindowVM.GetInstance.SplitInstructionMemory[eInstituteSplitInstructionResponse.SplitInstructionID].ParentInstructionID.ToString())
-                                Splitallocationviewmodel.GetInstance.split_all();
+                            if (SplitAllocationVM.GetInstance.ParentID == MainWindowVM.GetInstance.SplitInstructionMemory[eInstituteSplitInstructionResponse.SplitInstructionID].ParentInstructionID.ToString())
+                                SplitAllocationVM.GetInstance.OnLoad();
                         }
                     }
                     else //For Interactive

@@ -46,6 +46,30 @@ namespace CommonFrontEnd.ViewModel
             set { _memberListCount = value; NotifyPropertyChanged(); }
         }
 
+        private int _dealerListCount;
+        /// <summary>The dealers downloaded so far.</summary>
+        public int DealerListCount
+        {
+            get { return _dealerListCount; }
+            set { _dealerListCount = value; NotifyPropertyChanged(); }
+        }
+
+        private int _parentListCount;
+        /// <summary>The parent instructions downloaded so far.</summary>
+        public int ParentListCount
+        {
+            get { return _parentListCount; }
+            set { _parentListCount = value; NotifyPropertyChanged(); }
+        }
+
+        private int _splitListCount;
+        /// <summary>The split instructions downloaded so far.</summary>
+        public int SplitListCount
+        {
+            get { return _splitListCount; }
+            set { _splitListCount = value; NotifyPropertyChanged(); }
+        }
+
         /// <summary>Sends the member and the dealer download requests of the institution login.</summary>
         public static void PrcoessInstPersonalDownload()
         {

@@ -186,7 +186,7 @@ namespace CommonFrontEnd
     /// <summary>
     /// Texts and keys of Validations, MemoryManager, InstitutionParentSplitInstructionViewModel.
     /// </summary>
-    public static class CommonMessages
+    public static partial class CommonMessages
     {
         public const string msgCatInformation = "Cat information";
         public const string msgCatNegPriceNotAllowed = "Cat neg price not allowed";

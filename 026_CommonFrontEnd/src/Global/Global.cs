@@ -6,7 +6,7 @@ namespace CommonFrontEnd.Global
     /// The settings files the main window reads from the working folder, their sections and keys, and the
     /// caller's place for the error log.
     /// </summary>
-    public static class Global
+    public static partial class Global
     {
         public const string SETTINGSFILE_INI = "ClassiCalTWS.ini";
         public const string BOLT_INI = @"..\..\Bolt.ini";

@@ -210,7 +210,7 @@ namespace CommonFrontEnd.SharedMemories
                                 // Only the first broker whose member ID matches receives the login
                                 // increment. The count is never decremented here, so a repeated
                                 // logged-in record for the same dealer adds again.
-                                var broker = MainWindowVM.GetInstance.BrokerEmpanelmentMemory.Values.Where(x => x.MemberId.Equals(Convert.ToInt32(objOrigEINSTMemberPersonalDownloadUMS.MemberID))).FirstOrDefault();
+                                var broker = MainWindowVM.GetInstance.BrokerEmpanelmentMemory.Values.Where(x => x.BrokerId.Equals(Convert.ToInt32(objOrigEINSTMemberPersonalDownloadUMS.MemberID))).FirstOrDefault();
                                 if (broker != null)
                                 {
                                     if (objOrigEINSTMemberPersonalDownloadUMS.IsLoggedIn == CommonMessages.Y)

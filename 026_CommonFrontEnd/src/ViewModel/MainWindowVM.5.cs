@@ -104,8 +104,8 @@ namespace CommonFrontEnd.ViewModel
 				// Global.ParentListVisibility and SplitListVisibility are shared through Global
 				// rather than held on this view model, so they are assigned only in this branch
 				// and in no other.
-				Global.ParentListVisibility = ConstantMessages.Visible;
-				Global.SplitListVisibility = ConstantMessages.Visible;
+				Global.Global.ParentListVisibility = ConstantMessages.Visible;
+				Global.Global.SplitListVisibility = ConstantMessages.Visible;
 				BrokerLimitVisiblity = ConstantMessages.Visible;
 				DoNotShowSettingVisibility = ConstantMessages.Collapsed;
 				BrokerLimitSettingVisiblity = ConstantMessages.Visible;

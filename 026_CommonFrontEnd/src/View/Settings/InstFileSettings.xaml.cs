@@ -18,7 +18,7 @@ namespace CommonFrontEnd.View.Settings
             InitializeComponent();
             // Each new window gets its own view model, so settings state is not shared between
             // instances.
-            this.DataContext = new InstFileSettingsVM();
+            this.DataContext = new ViewModel.Settings.INSTAuthenticationVM();
             this.Owner = System.Windows.Application.Current.MainWindow;
             // The style is applied once the native window handle exists, which is not the case yet
             // inside the constructor.

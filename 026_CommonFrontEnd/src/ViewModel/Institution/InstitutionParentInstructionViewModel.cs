@@ -1605,7 +1605,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                             {
                                 // A fully executed instruction can be modified only when the
                                 // FullyExecuted access right is checked.
-                                if (MainWindowVM.GetInstance.ParentInstructionMemory[SelectedParentInstructionId].InstructionStatus.ToLower().Contains(StaticStrings.FullyExecutedTerminal) && (institutionParentInstructionModel.AUDFlag == StaticStrings.UpdateAudFlag || institutionParentInstructionModel.AUDFlag == StaticStrings.EntryAUDFlag) && !InstitutionAccessRightsViewModel.InstitutionAccessRightsMemory[Convert.ToInt32(AccessRights.FullyExecuted)].LstInstRightIsChecked)
+                                if (MainWindowVM.GetInstance.ParentInstructionMemory[SelectedParentInstructionId].InstructionStatus.ToLower().Contains(StaticStrings.FullyExecutedTerminal) && (institutionParentInstructionModel.AUDFlag == StaticStrings.UpdateAudFlag || institutionParentInstructionModel.AUDFlag == StaticStrings.EntryAUDFlag) && !InstitutionAccessRightsViewModel.InstitutionAccessRightsMemory[Convert.ToInt32(CommonFrontEnd.Common.Enumerations.AccessRights.FullyExecuted)].LstInstRightIsChecked)
                                 {
                                     ReplyMessage = "You are not authorized to Modify";
                                     CommonFunctions.WriteIntoInstitueErrorLogFile(StaticStrings.InstituteParentInstructionVM, Title, errorDescription, errorException, errorInnerException, errorSource, ReplyMessage, parentInstructionId, splitInstructionId);
@@ -1685,7 +1685,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                             }
                             else
                             {
-                                if (MainWindowVM.GetInstance.ParentInstructionMemory[SelectedParentInstructionId].InstructionStatus.ToLower().Contains(StaticStrings.FullyExecutedTerminal) && (institutionParentInstructionModel.AUDFlag == StaticStrings.UpdateAudFlag || institutionParentInstructionModel.AUDFlag == StaticStrings.EntryAUDFlag) && !InstitutionAccessRightsViewModel.InstitutionAccessRightsMemory[Convert.ToInt32(AccessRights.FullyExecuted)].LstInstRightIsChecked)
+                                if (MainWindowVM.GetInstance.ParentInstructionMemory[SelectedParentInstructionId].InstructionStatus.ToLower().Contains(StaticStrings.FullyExecutedTerminal) && (institutionParentInstructionModel.AUDFlag == StaticStrings.UpdateAudFlag || institutionParentInstructionModel.AUDFlag == StaticStrings.EntryAUDFlag) && !InstitutionAccessRightsViewModel.InstitutionAccessRightsMemory[Convert.ToInt32(CommonFrontEnd.Common.Enumerations.AccessRights.FullyExecuted)].LstInstRightIsChecked)
                                 {
                                     ReplyMessage = "You are not authorized to Modify";
                                     CommonFunctions.WriteIntoInstitueErrorLogFile(StaticStrings.InstituteParentInstructionVM, Title, errorDescription, errorException, errorInnerException, errorSource, ReplyMessage, parentInstructionId, splitInstructionId);

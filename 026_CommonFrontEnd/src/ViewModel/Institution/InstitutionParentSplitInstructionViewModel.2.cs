@@ -140,7 +140,7 @@ namespace CommonFrontEnd.ViewModel.Institution
             // The list is cleared and refilled so that it mirrors the stored profiles for this
             // screen.
             AddSubMenuProfile.Clear();
-            var profilename = CommonFunctions.LoadColumnProfileForWindows(Resource.SPLITPARENTINSTRUCTION);
+            var profilename = (ObservableCollection<string>)CommonFunctions.LoadColumnProfileForWindows(Resource.SPLITPARENTINSTRUCTION);
 
             foreach (var item in profilename)
             {
@@ -161,7 +161,7 @@ namespace CommonFrontEnd.ViewModel.Institution
             List<string> columnname_List = new List<string>();
             for (int i = 0; i < collections.Count; i++)
             {
-                string profilName = collections.Select(n => n.ProfileName).FirstOrDefault();
+                string profilName = collections.Select(n => n.ColProfile).FirstOrDefault();
                 if (SelectedProfilename == profilName)
                 {
                     columnname_List.Add(collections[i].ColumnName);
@@ -406,7 +406,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                     // is then re-read from the store.
                     ColumnProfilingVM.GetInstance.UpdateDefaultProfile(FileNameVM.GetInstance.txtProfileName, Resource.SPLITPARENTINSTRUCTION); // to update to the database
                     SaveColumnProfile();
-                    ColumnChooser();
+                    ColumnChooser(FileNameVM.GetInstance.txtProfileName);
                     ColumnProfilingVM.UpdateColumnProfiles();
                     string defaulProfile = ColumnProfilingVM.CheckUserDefaultProfilePresentOrNNot(Resource.SPLITPARENTINSTRUCTION); // On updating take the profie name and ne him the profile 
                     // When no default is set, the first created profile is selected instead.
@@ -424,7 +424,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                 // Choosing "choose your profile" saves under the user's default profile if one
                 // exists. Otherwise the user must pick one first.
                 if (!defaulProfile.Equals(string.Empty))
-                    ButtonSwitch(defaulProfile);
+                    EditColumnProfiles(defaulProfile);
                 else
                 {
                     MessageBox.Show(Resource.PROFILENAMECHOOSE, Resource.MTS, MessageBoxButton.OK, MessageBoxImage.Asterisk);
@@ -433,7 +433,7 @@ namespace CommonFrontEnd.ViewModel.Institution
             }
             else
             {
-                ButtonSwitch(ProfileNm);
+                EditColumnProfiles(ProfileNm);
             }
         }
 
@@ -471,7 +471,7 @@ namespace CommonFrontEnd.ViewModel.Institution
 
             ObservableCollection<ColumnProfilingModel> columnprofile = new ObservableCollection<ColumnProfilingModel>();
             List<TouchlineWindow> ListOfColumn = MasterSharedMemory.objTouchlineCollection
-                                           .Where(i => i.ControlName == "" || i.ControlName == "04 Parent Institution Instruction").ToList();
+                                           .Where(i => i.ScreenName == "" || i.ScreenName == "04 Parent Institution Instruction").ToList();
             for (int j = 0; j < sortedcolumns.Count; j++)
             {
                 for (int i = 0; i < ListOfColumn.Count; i++)

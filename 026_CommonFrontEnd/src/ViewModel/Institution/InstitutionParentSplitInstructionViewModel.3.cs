@@ -251,7 +251,7 @@ namespace CommonFrontEnd.ViewModel.Institution
             List<string> listProfile = new List<string>();
             for (int i = 0; i < oColumnGetData.Count; i++)
             {
-                string p = oColumnGetData.Select(Row => Row.ProfileName).FirstOrDefault();
+                string p = oColumnGetData.Select(Row => Row.ColProfile).FirstOrDefault();
                 if (SelectedProfilenameHL == p)
                 {
                     listProfile.Add(oColumnGetData[i].ColumnName);

@@ -475,16 +475,16 @@ namespace CommonFrontEnd.ViewModel.Institution
                             }
 
                             int totalCount = BatchOrderQueue.Count;
-                            ParentBatchUploadHelper.InsertLoadFileErrors(BatchOrderQueue);
+                            ParentBatchVM.AddInstructionToBatchMemory(BatchOrderQueue);
 
                             string configSubFolder = string.Format(Assets.FolderPathString, dt.Date.ToString("yyyyMMdd"), dt.Date.ToString("MMddyy"), dt.Date.ToString("ddMMMyyyy"));
                             DirectoryInfo config12 = new DirectoryInfo(Path.GetFullPath(Path.Combine(outputFilePath, configSubFolder)));
 
                             // The popup appears only when every record errored, so totalProcessed
                             // is always 0 there.
-                            if (ParentBatchUploadHelper.TotalRecords == ParentBatchLoadFileErrorsVM.Errorcount)
+                            if (ParentBatchVM.RecordCount == ParentBatchLoadFileErrorsVM.Errorcount)
                             {
-                                int totalProcessed = ParentBatchUploadHelper.TotalRecords - ParentBatchLoadFileErrorsVM.Errorcount;
+                                int totalProcessed = ParentBatchVM.RecordCount - ParentBatchLoadFileErrorsVM.Errorcount;
                                 CommonMessages.MessageBoxWithAutoClose("Total Processed" + GetInstance.ParentBatchFileName + totalProcessed.ToString() + "Total Errors" + ParentBatchLoadFileErrorsVM.Errorcount.ToString(), "Errors", notepad.ToString());
                             }
 

@@ -732,7 +732,7 @@ namespace CommonFrontEnd.ViewModel.Institution
 
             UpdateParentWindowMembertraders();
 
-            ActionRefresh += SplitActionRefresh;
+            ActionRefresh += CalculateArithmeticOperationsOnScrip_ParentInst;
 
 
 
@@ -1083,7 +1083,7 @@ namespace CommonFrontEnd.ViewModel.Institution
 
 
 
-                SplitActionRefresh(new ScripDetails
+                CalculateArithmeticOperationsOnScrip_ParentInst(new ScripDetails
 
                 {
 
@@ -1099,7 +1099,7 @@ namespace CommonFrontEnd.ViewModel.Institution
 
                     long NSEScriptCode = CommonFunctions.GetNSEScripCodeForZALVITROScripCode(scripCode).Item1;
 
-                    SplitActionRefresh(new ScripDetails
+                    CalculateArithmeticOperationsOnScrip_ParentInst(new ScripDetails
 
                     {
 
@@ -1212,7 +1212,7 @@ namespace CommonFrontEnd.ViewModel.Institution
 
             {
 
-                BulkParameterChange.GetInstance.LoadListForBulkChange(SelectedSplitInstructionList);
+                SplitPriceBulkChangeVM.GetInstance.AddIntoSplitGrid(SelectedSplitInstructionList);
 
             }
 

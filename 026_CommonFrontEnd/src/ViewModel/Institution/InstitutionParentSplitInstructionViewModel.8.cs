@@ -53,7 +53,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                     // The same stop gets one of two messages. The message comes from the newer
                     // status description: FE means fully executed, and any other value means the
                     // rest was deleted.
-                    if (NewInstructionStatusString == CommonFrontEnd.Common.EL.InstitutionConstants.ConstFE)
+                    if (NewInstructionStatusString == InstitutionConstants.ConstFE)
                         ReplyMessage = "Instruction has been fully executed";
                     else
                         ReplyMessage = "No more quantity left to delete for this split";

@@ -151,7 +151,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                 if (CommonFrontEnd.SharedMemories.MasterSharedMemory.objMastertxtDictBaseZALVITRO != null)
                 {
                     ScripIdList = CommonFrontEnd.SharedMemories.MasterSharedMemory.objCommonDictMap.Values
-                        .Cast<CommonDictMap>().Select(x => x.ScripId).ToList();
+                        .Cast<CommonDictMap>().Select(x => x.ScripId_str).ToList();
                 }
             }
         }
@@ -215,7 +215,7 @@ namespace CommonFrontEnd.ViewModel.Institution
 
                         }
                         //Request touchline for the selected scrip
-                        bowProcessor.ProcessBOWBroadcastTouchlineRequest(NSEScripcode);
+                        bowProcessor.ProcessBOWBroadcastTouchlineRequest(NSEScripcode, 4);
                         // The NSE code is stored before the scrip-changed callback runs, so the
                         // callback and the next call see the scrip that is now subscribed.
                         ParentSplitNSEScripcode = NSEScripcode;

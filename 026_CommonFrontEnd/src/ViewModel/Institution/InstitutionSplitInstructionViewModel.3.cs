@@ -108,10 +108,10 @@ namespace CommonFrontEnd.ViewModel.Institution
                         if (!AppData.IsInstTerminal)
                         {
                             FundManagerList = new ObservableCollection<FundManagerLookup>();
-                            // The logged-in dealer is matched by DealerName against
-                            // AppData.TraderID. Fund managers are loaded only when that match is
+                            // The logged-in dealer is matched by its trader id against
+                            // AppData.TraderId. Fund managers are loaded only when that match is
                             // found.
-                            DealerTraderModel loggedInDealer = MainWindowVM.GetInstance.DealerMemory.Values.FirstOrDefault(x => x.DealerName == AppData.TraderID);
+                            DealerTraderModel loggedInDealer = MainWindowVM.GetInstance.DealerMemory.Values.FirstOrDefault(x => x.DealerTraderId == AppData.TraderId);
                             if (loggedInDealer != null)
                             {
                                 LoadFundManagerList(loggedInDealer.UserMemberId);
@@ -596,7 +596,7 @@ namespace CommonFrontEnd.ViewModel.Institution
         {
             Duration = string.Empty;
             if (institutionSplitInstructionView != null)
-                institutionSplitInstructionView.dtpStartTimeCallback.Enabled = IsStartTime ? false : true;
+                institutionSplitInstructionView.dtpStartTimeCallback.IsEnabled = IsStartTime ? false : true;
         }
         /// <summary>
         /// This method will be executed when the End Time Custom CheckBox is Checked.
@@ -607,7 +607,7 @@ namespace CommonFrontEnd.ViewModel.Institution
             Duration = string.Empty;
             if (institutionSplitInstructionView != null)
             {
-                institutionSplitInstructionView.dtpEndTimeCallback.Enabled = IsEndTimeCustom ? true : false;
+                institutionSplitInstructionView.dtpEndTimeCallback.IsEnabled = IsEndTimeCustom ? true : false;
                 // When a custom end time is chosen with an explicit start time, the end time is
                 // checked against the start right away.
                 if (!IsStartTime && IsEndTimeCustom)

@@ -15,6 +15,9 @@ namespace CommonFrontEnd.ViewModel.Institution
 {
     // The login session (MarketWatch.Shared.SessionData) read under another name.
     using IFSAgent = MarketWatch.Shared.SessionData;
+    // The saved split instruction, read from SplitInstructionMemory under these names.
+    using BaseModel = CommonFrontEnd.Model.Institution.MainInstructionModel;
+    using SplitInstructionParamsModel = CommonFrontEnd.Model.Institution.MainInstructionModel;
     public partial class InstitutionSplitInstructionViewModel : BaseViewModel
     {
         #region Function

@@ -105,7 +105,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                             memberData.ExceededLimitResp = 1;
                             // The same model object is resent, not a copy. The reply to the resend
                             // comes back through this method again.
-                            MWConstants.instMarketWatch.ProcessInstitueSplitInstructionRequest(memberData);
+                            (슩쌋 ?? (슩쌋 = new Processor.INST.INSTAuthenticationProcessor())).ProcessInstitueSplitInstructionRequest(memberData);
                         }
                         else
                         {
@@ -135,7 +135,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                         if (result == MessageBoxResult.Yes)
                         {
                             id.ExceededLimitResp = ResendRequest;
-                            MWConstants.instMarketWatch.ProcessInstitueSplitInstructionRequest(id);
+                            (슩쌋 ?? (슩쌋 = new Processor.INST.INSTAuthenticationProcessor())).ProcessInstitueSplitInstructionRequest(id);
                         }
                         else
                         {

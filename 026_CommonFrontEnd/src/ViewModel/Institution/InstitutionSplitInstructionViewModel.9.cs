@@ -365,7 +365,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                 // and account from the parent in ParentInstructionMemory; a new split uses
                 // condition 1 and blank values. The parent id must parse as an integer and be
                 // present in memory.
-                SelectedPriceConditionType = (PriceConditionType)(IsCreateSplitInstruction ? 1 : MainWindowVM.GetInstance.ParentInstructionMemory[Convert.ToInt32(SelectedParentInstructionId)].PriceCondition);
+                SelectedPriceConditionType = (IsCreateSplitInstruction ? (PriceConditionType)1 : MainWindowVM.GetInstance.ParentInstructionMemory[Convert.ToInt32(SelectedParentInstructionId)].PriceCondition);
                 ConditionPrice = IsCreateSplitInstruction ? string.Empty : MainWindowVM.GetInstance.ParentInstructionMemory[Convert.ToInt32(SelectedParentInstructionId)].ConditionPrice;
                 Account = IsCreateSplitInstruction ? string.Empty : MainWindowVM.GetInstance.ParentInstructionMemory[Convert.ToInt32(SelectedParentInstructionId)].Account;
             }

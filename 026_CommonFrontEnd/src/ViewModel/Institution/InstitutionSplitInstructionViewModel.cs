@@ -363,7 +363,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                     FundManagerList = new ObservableCollection<FundManagerLookup>();
                     // The dealer is found by UserMemberId, while the limits are found by broker
                     // name, so the same string must serve as both for both lookups to match.
-                    DealerTraderModel selectMember = MainWindowVM.GetInstance.DealerMemory.Values.FirstOrDefault(c => c.UserMemberId == SelectedMemberName);
+                    DealerTraderModel selectMember = MainWindowVM.GetInstance.DealerMemory.Values.FirstOrDefault(c => c.UserMemberId.ToString() == SelectedMemberName);
                     if (selectMember != null)
                     {
                         GetFundManagerSubTrader(selectMember.UserMemberId);
@@ -1142,7 +1142,7 @@ namespace CommonFrontEnd.ViewModel.Institution
             // SelectedBuySellFlag trigger it, so it runs again whichever of the two is set second.
             if (SelectedScripId != null && SelectedScripId.Any())
             {
-                string scripCodefromScripId = Common.CommonFunctions.GetScripCodeFromScripID(SelectedScripId);
+                long scripCodefromScripId = Common.CommonFunctions.GetScripCodeFromScripID(SelectedScripId);
                 // The indexer throws KeyNotFoundException when the scrip code is missing from the
                 // master dictionary. Convert.ToInt32 throws on a non-numeric code. Neither is
                 // caught here, so the exception reaches the property setter that triggered it.

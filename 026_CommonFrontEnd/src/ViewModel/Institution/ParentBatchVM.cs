@@ -225,7 +225,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                     }
 
                     //update batchload settings
-                    if (CommonFrontEnd.ViewModel.Settings.INSTFileSettingsVM.GetInstance.UploadFromPath)
+                    if (CommonFrontEnd.ViewModel.Settings.INSTAuthenticationVM.GetInstance.UploadFromPath)
                     {
                         MainWindowVM.parserINST.AddSetting("Parent Batch Count", "Count", SeqNo);
                         MainWindowVM.parserINST.SaveSettings(MainWindowVM.INSTINIPath.ToString());

@@ -395,7 +395,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                                     // The price is validated only when the row has a scrip code.
                                     // Without one, conditionpriceValidated keeps its starting
                                     // value of true.
-                                    conditionpriceValidated = Validations.ValidateInstitutionConditionPrice(ParentQuickSplitCollection[loopCount].ScripCode.ToString(), ParentQuickSplitCollection[loopCount].ConditionPrice, ref errorMessage, ref priceTickBandID, Title, ParentQuickSplitCollection[loopCount].ParentInstructionID);
+                                    conditionpriceValidated = Validations.ValidateInstitutionConditionPrice(ParentQuickSplitCollection[loopCount].ScripCode.ToString(), ParentQuickSplitCollection[loopCount].ConditionPrice, ref errorMessage, ref priceTickBandID, Title, ParentQuickSplitCollection[loopCount].ParentInstructionID, 0);
                                     if (!string.IsNullOrWhiteSpace(errorMessage))
                                     {
                                         ErrorMessage = errorMessage;

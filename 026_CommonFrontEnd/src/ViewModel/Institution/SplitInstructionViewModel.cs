@@ -243,12 +243,13 @@ namespace CommonFrontEnd.ViewModel.Institution
                     BrokerEmpanelmentModel vm;
                     if (MainWindowVM.GetInstance.BrokerEmpanelmentMemory != null)
                     {
-                        // Only the first empanelment entry found for the scrip is checked. If
-                        // there is no entry, or the memory is null, the split is allowed through.
-                        vm = MainWindowVM.GetInstance.BrokerEmpanelmentMemory.Values.Where(x => x.ScripID ==SelectedScripId).FirstOrDefault();
+                        // Only the first empanelment entry found for the selected broker is
+                        // checked. If there is no entry, or the memory is null, the split is
+                        // allowed through.
+                        vm = MainWindowVM.GetInstance.BrokerEmpanelmentMemory.Values.Where(x => x.BrokerId == SelectedMemberTrader.UserMemberId).FirstOrDefault();
                         if (vm != null)
                         {
-                            // Any status other than 1 on the empanelment entry for this scrip is
+                            // Any status other than 1 on the empanelment entry of this broker is
                             // treated as a suspended broker. The user is warned and null is
                             // returned, so callers must treat null as "do not save".
                             if (vm.EmpaneledBrokerStatus != 1)

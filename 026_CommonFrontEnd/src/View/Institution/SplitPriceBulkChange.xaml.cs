@@ -1,5 +1,6 @@
 using CommonFrontEnd.Common;
 using CommonFrontEnd.ViewModel;
+using CommonFrontEnd.ViewModel.Institution;
 using System;
 using System.Collections.Concurrent;
 using System.Windows;

@@ -228,6 +228,7 @@ namespace CommonFrontEnd.ViewModel
                 else
                 {
                     _InstitutionParentSplitInstruction = new InstitutionParentSplitInstructionView();
+                    InstitutionParentSplitInstructionViewModel.GetInstance.LoadMultipleSplitOnStart();
                     _InstitutionParentSplitInstruction.Owner = Application.Current.MainWindow;
                     CommonFunctions.GetWindowsLocation(_InstitutionParentSplitInstruction);
                     _InstitutionParentSplitInstruction.Activate();

@@ -452,7 +452,7 @@ namespace CommonFrontEnd.ViewModel.Institution
         /// passes override earlier ones. After that it loads data, subscribes to live updates and
         /// binds the grid. Each call adds another handler to every event it subscribes to.
         /// </summary>
-        private void LoadMultipleSplitOnStart()
+        public void LoadMultipleSplitOnStart()
 
         {
 

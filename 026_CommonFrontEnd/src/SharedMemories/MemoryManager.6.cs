@@ -275,9 +275,9 @@ namespace CommonFrontEnd.SharedMemories
                             LastParentPendQty = Convert.ToInt64(parentInstruction.PendingQuantity);
                             parentInstruction.BrokerTraderID = Convert.ToString(currentParent.BoltMember);
                             // Only the broker member is known for an institute split, so the first
-                            // trader whose InstituteID matches supplies the name. Both the trader
+                            // trader of that member (UserMemberId) supplies the name. Both the trader
                             // and member columns show the institute name.
-                            var broker = ViewModel.MainWindowVM.GetInstance.TraderMemory.Values.Where(x => x.InstituteID == currentParent.BoltMember).FirstOrDefault();
+                            var broker = ViewModel.MainWindowVM.GetInstance.TraderMemory.Values.Where(x => x.UserMemberId == currentParent.BoltMember).FirstOrDefault();
                             if (broker != null)
                             {
                                 parentInstruction.Tradername = broker.InstituteName;

@@ -621,16 +621,16 @@ namespace CommonFrontEnd.SharedMemories
                                 {
                                     // For an AR modify, a readable line describing the instruction
                                     // as it was before the change is built from the entry in
-                                    // InstructionMemory. Filler4 takes the place of the status
-                                    // description when it is present.
+                                    // InstructionMemory. Its internal remarks (the message's Filler4)
+                                    // take the place of the status description when present.
                                     if (SplitInstrdetails.InstructionStatus == CommonFrontEnd.Model.Institution.InstructionStatus.AR.ToString() && splitinstructionrecieved.AUDFlag == FrontEndConstants.Update)
                                     {
                                         if (MainWindowVM.GetInstance.InstructionMemory.ContainsKey(splitinstructionrecieved.SplitInstructionID))
                                         {
-                                            if (string.IsNullOrEmpty(MainWindowVM.GetInstance.InstructionMemory[splitinstructionrecieved.SplitInstructionID].Filler4))
+                                            if (string.IsNullOrEmpty(MainWindowVM.GetInstance.InstructionMemory[splitinstructionrecieved.SplitInstructionID].InternalRemarksForSplit))
                                                 splitinstructionrecieved.OldInstructionMessage = splitinstructionrecieved.LastUpdateInDateTimeFormat + ": " + MainWindowVM.GetInstance.InstructionMemory[splitinstructionrecieved.SplitInstructionID].BuyOrSell + ": " + MainWindowVM.GetInstance.InstructionMemory[splitinstructionrecieved.SplitInstructionID].Quantity + " @ " + MainWindowVM.GetInstance.InstructionMemory[splitinstructionrecieved.SplitInstructionID].PriceInDecimal.ToString() + " -> " + MainWindowVM.GetInstance.InstructionMemory[splitinstructionrecieved.SplitInstructionID].InstructionStatusDescription;
                                             else
-                                                splitinstructionrecieved.OldInstructionMessage = splitinstructionrecieved.LastUpdateInDateTimeFormat + ": " + MainWindowVM.GetInstance.InstructionMemory[splitinstructionrecieved.SplitInstructionID].BuyOrSell + ": " + MainWindowVM.GetInstance.InstructionMemory[splitinstructionrecieved.SplitInstructionID].Quantity + " @ " + MainWindowVM.GetInstance.InstructionMemory[splitinstructionrecieved.SplitInstructionID].PriceInDecimal.ToString() + FrontEndConstants.HyphenSeparator + MainWindowVM.GetInstance.InstructionMemory[splitinstructionrecieved.SplitInstructionID].Filler4;
+                                                splitinstructionrecieved.OldInstructionMessage = splitinstructionrecieved.LastUpdateInDateTimeFormat + ": " + MainWindowVM.GetInstance.InstructionMemory[splitinstructionrecieved.SplitInstructionID].BuyOrSell + ": " + MainWindowVM.GetInstance.InstructionMemory[splitinstructionrecieved.SplitInstructionID].Quantity + " @ " + MainWindowVM.GetInstance.InstructionMemory[splitinstructionrecieved.SplitInstructionID].PriceInDecimal.ToString() + FrontEndConstants.HyphenSeparator + MainWindowVM.GetInstance.InstructionMemory[splitinstructionrecieved.SplitInstructionID].InternalRemarksForSplit;
                                         }
                                     }
                                     // The ContainsKey check above prevents a duplicate-key

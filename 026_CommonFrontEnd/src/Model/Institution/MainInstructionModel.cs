@@ -180,6 +180,18 @@ namespace CommonFrontEnd.Model.Institution
             }
         }
 
+        private string _OldInstructionMessage;
+        /// <summary>The instruction as it stood before the modification that awaits acknowledgement.</summary>
+        public string OldInstructionMessage
+        {
+            get { return _OldInstructionMessage; }
+            set
+            {
+                _OldInstructionMessage = value;
+                NotifyPropertyChanged(nameof(OldInstructionMessage));
+            }
+        }
+
         public string BalanceQuantitySplit
         {
             get { return _BalanceQuantitySplit; }

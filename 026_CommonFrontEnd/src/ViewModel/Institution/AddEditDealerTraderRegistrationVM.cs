@@ -23,7 +23,7 @@ namespace CommonFrontEnd.ViewModel.Institution
     /// instance, and the rights lists are static, so state carries over between openings until
     /// Clear or a Set...View method resets it.
     /// </summary>
-    internal class AddEditDealerTraderRegistrationVM : BaseViewModel
+    internal partial class AddEditDealerTraderRegistrationVM : BaseViewModel
     {
         /// <summary>
         /// Set by the caller before the window opens. When it is false and DealerTraderId is 0 on

@@ -112,7 +112,6 @@ namespace CommonFrontEnd.ViewModel.Institution
         public void FourPMCreateFileForParentInstBatch(int calledFrom)
         {
             SaveInstructionLog(CommonConstants.ParentInstruction);
-            IsParentBatchHeaderWritten = true;
             if (calledFrom == 2)
                 MessageBox.Show(CommonConstants.ParentInstruction, CommonConstants.InstructionCaptionMessage, MessageBoxButton.OK, MessageBoxImage.Information);
         }

@@ -439,7 +439,7 @@ namespace CommonFrontEnd.ViewModel
                 _LimitManagementView.AddInWindowsDict();
                 // The limit settings are fetched again on every open, including when an existing
                 // window is only refocused.
-                LimitManagementVM.GetInstance.GetLimitSettingData();               
+                LimitManagementVM.GetInstance.InstituteRequestBrokerLimits();
             }
         }
 

@@ -46,16 +46,24 @@ namespace CommonFrontEnd.ViewModel.Institution
         }
     }
 
-    /// <summary>The parent instructions' scheme-wise allocations, by scheme key, that the allocation report lists.</summary>
+    /// <summary>The parent instructions' scheme-wise allocations, by scheme key, that the allocation report lists (the allocation screen's).</summary>
     internal static class ParentInstructionVM
     {
-        public static System.Collections.Generic.Dictionary<string, Model.Institution.ParentInstructionModel> SchemeWiseParentMemory = new System.Collections.Generic.Dictionary<string, Model.Institution.ParentInstructionModel>();
+        public static System.Collections.Generic.Dictionary<string, Model.Institution.ParentInstructionModel> SchemeWiseParentMemory
+        {
+            get => global::슥.AllocationViewModel.MergedInstructions;
+            set => global::슥.AllocationViewModel.MergedInstructions = value;
+        }
     }
 
-    /// <summary>The split instructions' scheme-wise allocations, by scheme key, that the allocation report lists.</summary>
+    /// <summary>The split instructions' scheme-wise allocations, by scheme key, that the allocation report lists (the split allocation screen's).</summary>
     internal static class SplitInstructionVM
     {
-        public static System.Collections.Generic.Dictionary<string, Model.Institution.MainInstructionModel> SchemeWiseSplitMemory = new System.Collections.Generic.Dictionary<string, Model.Institution.MainInstructionModel>();
+        public static System.Collections.Generic.Dictionary<string, Model.Institution.MainInstructionModel> SchemeWiseSplitMemory
+        {
+            get => SplitAllocationVM.SchemeWiseSplitMemory;
+            set => SplitAllocationVM.SchemeWiseSplitMemory = value;
+        }
     }
 
     /// <summary>The quick split window's view model, as the split screen and the processor name it.</summary>

@@ -249,10 +249,10 @@ namespace CommonFrontEnd.ViewModel.Institution
                 if (this.ValidateDeleteParent(SelectedParentInstruction))
                 {
                     MainWindowVM.GetInstance.Allocation();
-                    // The instruction is removed from price subscription twice, once by its id and
-                    // once by the model, because both overloads are called.
-                    PriceSubscription.GetInstance.RemoveChild(GetInstance.SelectedParentInstruction.ParentInstructionID);
-                    PriceSubscription.GetInstance.RemoveChild(GetInstance.SelectedParentInstruction);
+                    // The allocation screen lists the parent's scheme allocations, then takes the
+                    // parent's quantities (its balance is worked out from that list).
+                    global::슥.AllocationViewModel.GetInstance.RefreshSplitInstructionList(GetInstance.SelectedParentInstruction.ParentInstructionID);
+                    global::슥.AllocationViewModel.GetInstance.Initialize(GetInstance.SelectedParentInstruction);
                 }
             }
             else
@@ -475,16 +475,16 @@ namespace CommonFrontEnd.ViewModel.Institution
                             }
 
                             int totalCount = BatchOrderQueue.Count;
-                            ParentBatchUploadHelper.InsertLoadFileErrors(BatchOrderQueue);
+                            ParentBatchVM.AddInstructionToBatchMemory(BatchOrderQueue);
 
                             string configSubFolder = string.Format(Assets.FolderPathString, dt.Date.ToString("yyyyMMdd"), dt.Date.ToString("MMddyy"), dt.Date.ToString("ddMMMyyyy"));
                             DirectoryInfo config12 = new DirectoryInfo(Path.GetFullPath(Path.Combine(outputFilePath, configSubFolder)));
 
                             // The popup appears only when every record errored, so totalProcessed
                             // is always 0 there.
-                            if (ParentBatchUploadHelper.TotalRecords == ParentBatchLoadFileErrorsVM.Errorcount)
+                            if (ParentBatchVM.RecordCount == ParentBatchLoadFileErrorsVM.Errorcount)
                             {
-                                int totalProcessed = ParentBatchUploadHelper.TotalRecords - ParentBatchLoadFileErrorsVM.Errorcount;
+                                int totalProcessed = ParentBatchVM.RecordCount - ParentBatchLoadFileErrorsVM.Errorcount;
                                 CommonMessages.MessageBoxWithAutoClose("Total Processed" + GetInstance.ParentBatchFileName + totalProcessed.ToString() + "Total Errors" + ParentBatchLoadFileErrorsVM.Errorcount.ToString(), "Errors", notepad.ToString());
                             }
 

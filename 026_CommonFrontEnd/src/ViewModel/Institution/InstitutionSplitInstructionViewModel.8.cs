@@ -105,7 +105,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                             memberData.ExceededLimitResp = 1;
                             // The same model object is resent, not a copy. The reply to the resend
                             // comes back through this method again.
-                            MWConstants.instMarketWatch.ProcessInstitueSplitInstructionRequest(memberData);
+                            (슩쌋 ?? (슩쌋 = new Processor.INST.INSTAuthenticationProcessor())).ProcessInstitueSplitInstructionRequest(memberData);
                         }
                         else
                         {
@@ -135,7 +135,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                         if (result == MessageBoxResult.Yes)
                         {
                             id.ExceededLimitResp = ResendRequest;
-                            MWConstants.instMarketWatch.ProcessInstitueSplitInstructionRequest(id);
+                            (슩쌋 ?? (슩쌋 = new Processor.INST.INSTAuthenticationProcessor())).ProcessInstitueSplitInstructionRequest(id);
                         }
                         else
                         {
@@ -410,8 +410,8 @@ namespace CommonFrontEnd.ViewModel.Institution
                             // This runs on every reply code, including non-zero ones, and indexes
                             // SplitInstructionMemory without a ContainsKey check. An unknown ID
                             // throws KeyNotFoundException.
-                            if (Splitallocation.GetInstance.ParentID == MainWindowVM.GetInstance.SplitInstructionMemory[eInstituteSplitInstructionResponse.SplitInstructionID].ParentInstructionID.ToString())
-                                Splitallocationviewmodel.GetInstance.split_all();
+                            if (SplitAllocationVM.GetInstance.ParentID == MainWindowVM.GetInstance.SplitInstructionMemory[eInstituteSplitInstructionResponse.SplitInstructionID].ParentInstructionID.ToString())
+                                SplitAllocationVM.GetInstance.OnLoad();
                         }
                     }
                     else //For Interactive

@@ -279,7 +279,7 @@ namespace CommonFrontEnd.SharedMemories
                 // Subscribes to prices for the scrip only when the parent instruction window is
                 // open. The master subscribe lookup indexes by scrip code and expects an entry to
                 // exist.
-                BowProcessor.Subscribe_ZALVITRO_NSE_Scrip_INST(unsubscribeindex: false, parentInstructionModel);
+                BowProcessor.Subscribe_ZALVITRO_NSE_Scrip_INST(iterateMemory: false, parentInstructionModel);
                 // The scrip code is read back from ParentInstructionMemory, so callers must store
                 // the model before calling this method.
                 SubscribeList.SubscribeScrip objSubscribeScrip = SubscribeList.SubscribeScripMemory.objMasterSubscribeScrip[(int)Convert.ToInt64(MainWindowVM.GetInstance.ParentInstructionMemory[parentInstructionModel.ParentInstructionID].ScripCode)];

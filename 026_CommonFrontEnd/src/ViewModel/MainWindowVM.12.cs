@@ -619,7 +619,7 @@ namespace CommonFrontEnd.ViewModel
 
                 // Runs for reply 0 and for each of the disconnection codes alike.
                 MasterSharedMemory.IndentifyRemoteTMCOrder();
-                MemoryManager.WarningMessage();
+                MemoryManager.WarningMessage(obj);
                 AssignTitle();
 
                 LoginScreenVM.GETInstanceLogin.OpenFOMWarningMessageBox();

@@ -52,7 +52,7 @@ namespace CommonFrontEnd.ViewModel
         {
             try
             {
-                MarketWatch _MarketwatchWindow = Application.Current.Windows.OfType<MarketWatch>().FirstOrDefault();
+                MarketWatch _MarketwatchWindow = Application.Current.Windows.OfType<Window>().Select(w => w.Content).OfType<MarketWatch>().FirstOrDefault();
                 if (_MarketwatchWindow != null)
                 {
                     // The prompt appears only for a watch-type file with unsaved changes.
@@ -306,7 +306,7 @@ namespace CommonFrontEnd.ViewModel
                     if (AdminTradeViewVM.fs1 != null)
                         AdminTradeViewVM.fs1.Close();
 
-                    MarketWatch _MarketwatchWindowOnClose = Application.Current.Windows.OfType<MarketWatch>().FirstOrDefault();
+                    MarketWatch _MarketwatchWindowOnClose = Application.Current.Windows.OfType<Window>().Select(w => w.Content).OfType<MarketWatch>().FirstOrDefault();
                     if (_MarketwatchWindowOnClose != null)
                     {
                         MarketWatchVM.SaveMarketWatchinINI();

@@ -155,11 +155,10 @@ namespace CommonFrontEnd.ViewModel
         //To Invoke for touchline AND OrderWindows From KeyBinding.
         public static void MenuTouchlineClick(HotKey _hotKey)
         {
-            // Only a missing market watch is created. An existing one is left as is, and this path
-            // never calls Show.
+            // Only a missing market watch is created. An existing one is left as is.
             if (SocketConnection.GETInstance.IsLoggedIN)
             {
-                var TouchlineWindow = Application.Current.Windows.OfType<MarketWatch>().FirstOrDefault();
+                var TouchlineWindow = Application.Current.Windows.OfType<Window>().Select(w => w.Content).OfType<MarketWatch>().FirstOrDefault();
                 var CMB = Application.Current.Windows.OfType<ConversionMessageBox>().FirstOrDefault();
                 var CsvWindow = Application.Current.Windows.OfType<ConvertToCSV>().FirstOrDefault();
                 if (TouchlineWindow == null)
@@ -167,8 +166,11 @@ namespace CommonFrontEnd.ViewModel
                     // No market watch is built while the SPR view is visible.
                     if (!SocketConnection.IsSPRVisible)
                     {
+                        // The touchline is a control (001 hosts it in its own form); here it opens in a window of its own.
                         TouchlineWindow = new MarketWatch();
-                        CommonFunctions.GetWindowsLocation(TouchlineWindow);
+                        Window touchlineHost = new Window { Content = TouchlineWindow, Title = nameof(MarketWatch), Owner = Application.Current.MainWindow };
+                        CommonFunctions.GetWindowsLocation(touchlineHost);
+                        touchlineHost.Show();
                         // The touchline timer starts only when a new market watch was created
                         // here.
                         TouchlineViewModel.GetInstance.InitTimer();

@@ -131,6 +131,10 @@ namespace CommonFrontEnd.Model.Institution
             set => _userMemberId = value;
         }
 
+        /// <summary>The member's exchange type and its sender id; the member download carries neither, so they stay unset.</summary>
+        public string MembersType { get; set; }
+        public int SenderID { get; set; }
+
         public int DealerTraderId
         {
             get => _dealerTraderId;

@@ -690,7 +690,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
                 case Key.PageUp:
                 case Key.PageDown:
                     e.Handled = false;
-                    MarketWatch objTouchLineWindow = System.Windows.Application.Current.Windows.OfType<MarketWatch>().FirstOrDefault();
+                    MarketWatch objTouchLineWindow = System.Windows.Application.Current.Windows.OfType<Window>().Select(w => w.Content).OfType<MarketWatch>().FirstOrDefault();
                     List<MarketWatchModel> SelectedItemList = new List<MarketWatchModel>();
                     break;
                 case Key.End:
@@ -706,7 +706,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
                     {
                         if (ObjTouchlineDataCollection != null && ObjTouchlineDataCollection.Count > 0)
                         {
-                            MarketWatch objMarketWatchWindow = System.Windows.Application.Current.Windows.OfType<MarketWatch>().FirstOrDefault();
+                            MarketWatch objMarketWatchWindow = System.Windows.Application.Current.Windows.OfType<Window>().Select(w => w.Content).OfType<MarketWatch>().FirstOrDefault();
 
                         }
                         break;

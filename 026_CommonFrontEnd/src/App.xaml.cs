@@ -24,7 +24,8 @@ namespace CommonFrontEnd
         /// <summary>
         /// The application resources the screens read: the menus' visibility after login, the
         /// order windows' side colours (the same texts the order view models set), the web apps
-        /// address and the order checks' texts.
+        /// address, the order checks' texts and the texts of the group limits' criteria and the option
+        /// chain's log lines.
         /// </summary>
         private void AddResources()
         {
@@ -47,6 +48,10 @@ namespace CommonFrontEnd
             Resources["_OrdTrdLabel"] = "Order trade label";
             Resources["MesVldCap"] = "Validation";
             Resources["MesErrCap"] = "Error";
+            Resources["lSelectCriteria"] = "Select criteria";
+            Resources["strOptionChainException"] = "Option chain exception ";
+            Resources["strMDOctailColorException"] = "Option chain colour exception ";
+            Resources["strMVOnExchangeSelectionChanged"] = "Option chain exchange selection exception ";
         }
     }
 }

@@ -175,8 +175,11 @@ namespace CommonFrontEnd.Common
         public static void UpdateSlicedOrderIDMemory(string orderId, int partialMsgTag, string scripCode)
         {
             if (partialMsgTag == 0 || string.IsNullOrEmpty(orderId)) return;
-            lock (MainWindowVM.SlicedOrderIDMemory)
-                MainWindowVM.SlicedOrderIDMemory[partialMsgTag] = AppendId(MainWindowVM.SlicedOrderIDMemory, partialMsgTag, orderId);
+            ScreenUpdate(() =>
+            {
+                lock (MainWindowVM.SlicedOrderIDMemory)
+                    MainWindowVM.SlicedOrderIDMemory[partialMsgTag] = AppendId(MainWindowVM.SlicedOrderIDMemory, partialMsgTag, orderId);
+            });
         }
 
         /// <summary>The last basket (slice number) of a trader, 0 when it has none.</summary>

@@ -1,4 +1,6 @@
+using System;
 using System.Collections.Generic;
+using System.IO;
 using System.Linq;
 using System.Windows;
 using System.Windows.Controls;
@@ -8,17 +10,33 @@ namespace CommonFrontEnd.Common
 {
     /// <summary>
     /// The open windows of the front end (by name), the place each window had when it was last
-    /// closed or hidden, and the keyboard helpers that the screens share.
+    /// closed or hidden, and the keyboard helpers that the screens share. No field or lambda of
+    /// this class has a WPF type, so that the class also loads where WPF can't (Mono).
     /// </summary>
     public static partial class CommonFunctions
     {
-        public static Dictionary<string, Window> WindowsDict = new Dictionary<string, Window>();
+        public static Dictionary<string, object> WindowsDict = new Dictionary<string, object>();
         private static readonly Dictionary<string, Rect> windowsLocation = new Dictionary<string, Rect>();
 
         public static bool openDialog;
         public static bool CPcodeopenDialog;
         public static bool NoticeopenDialog;
         public static bool SplitAutoRecallDialog;
+
+        /// <summary>
+        /// Runs a step of a job that updates the screens (their view models or windows). Where the
+        /// screens' types can't load (WPF under Mono) the step is skipped and the job goes on.
+        /// </summary>
+        public static void ScreenUpdate(Action update)
+        {
+            try
+            {
+                update();
+            }
+            catch (Exception ex) when (ex is TypeLoadException || ex is BadImageFormatException || ex is FileNotFoundException)
+            {
+            }
+        }
 
         private static string WindowKey(Window window)
         {
@@ -79,7 +97,11 @@ namespace CommonFrontEnd.Common
 
         public static void CloseWindowsOnEscape(object window)
         {
-            Window toClose = window as Window ?? Application.Current?.Windows.OfType<Window>().FirstOrDefault(w => w.IsActive);
+            Window toClose = window as Window;
+            if (toClose == null && Application.Current != null)
+                foreach (Window open in Application.Current.Windows)
+                    if (open.IsActive)
+                        toClose = open;
             toClose?.Close();
         }
 
@@ -91,7 +113,9 @@ namespace CommonFrontEnd.Common
         {
             if (grid == null) return;
             List<UIElement> ring = new List<UIElement> { grid };
-            ring.AddRange((controls ?? new UIElement[0]).Where(c => c != null).Distinct());
+            foreach (UIElement control in controls ?? new UIElement[0])
+                if (control != null && !ring.Contains(control))
+                    ring.Add(control);
             for (int i = 0; i < ring.Count; i++)
             {
                 UIElement next = ring[(i + 1) % ring.Count];

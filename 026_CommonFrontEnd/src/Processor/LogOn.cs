@@ -109,9 +109,9 @@ namespace CommonFrontEnd.Processor
                 logonReply.Month = eLogonReply.Month;
                 logonReply.Day = eLogonReply.Day;
                 logonReply.FailureCount = eLogonReply.FailureCount;
-                // The screens' part (WPF) is a method of its own: where the screens can't load,
-                // its failure stays in this try and the reply is still passed on below.
-                UpdateScreens(eLogonReply, logonReply);
+                // The screens' part (WPF) is a method of its own, run as a step that is skipped
+                // where the screens can't load (see ScreenUpdate).
+                CommonFunctions.ScreenUpdate(() => UpdateScreens(eLogonReply, logonReply));
                 // RollSettNo from the reply is stored as the peer-connected flag.
                 SIngletonClass.GETInstance.IsPeerConnected = eLogonReply.RollSettNo;
             }

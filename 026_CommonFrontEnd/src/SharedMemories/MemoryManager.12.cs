@@ -337,7 +337,7 @@ namespace CommonFrontEnd.SharedMemories
                         // and dequeue must take this same lock, or the queue can be corrupted.
                         lock (msgQueue)
                         {
-                            if (MainWindowVM.GetInstance.LoggingOrder == "1")
+                            if (LoggingOrder == "1")
                             {
                                 StopwatchUtility.LogMessage(bytesRead.ToString() + ":" + buffer.Length.ToString());
                             }

@@ -72,7 +72,7 @@ namespace CommonFrontEnd.SharedMemories
                     // This reads the WPF window collection, so this path has to run on the thread
                     // that owns the application. Only an open split-instruction window is
                     // refreshed.
-                    InstitutionSplitInstructionView objInstitutionSplitInstructionView = (from object currentWindow in Application.Current.Windows.OfType<InstitutionSplitInstructionView>() select currentWindow as InstitutionSplitInstructionView).FirstOrDefault();
+                    InstitutionSplitInstructionView objInstitutionSplitInstructionView = Application.Current.Windows.OfType<InstitutionSplitInstructionView>().FirstOrDefault();
 
                     if (objInstitutionSplitInstructionView != null)
                     {

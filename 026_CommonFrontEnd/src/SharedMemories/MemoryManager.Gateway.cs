@@ -85,6 +85,28 @@ namespace CommonFrontEnd.SharedMemories
         }
 
         /// <summary>
+        /// The main window's log setting (MainWindowVM.LoggingOrder) for the gateway's threads. The
+        /// main window is read in a method of its own: where its type can't load (WPF under Mono)
+        /// there is no setting, and nothing is logged.
+        /// </summary>
+        internal static string LoggingOrder
+        {
+            get
+            {
+                try { return MainWindowLoggingOrder(); }
+                catch (Exception) { return null; }
+            }
+        }
+
+        private static string MainWindowLoggingOrder() => ViewModel.MainWindowVM.GetInstance.LoggingOrder;
+
+        /// <summary>
+        /// The main window's log of institution frames, in a method of its own so that the frame
+        /// reader loads the main window's type only when it logs one.
+        /// </summary>
+        private static void InstLogging(byte[] frame, string direction) => ViewModel.MainWindowVM.InstLogging(frame, direction);
+
+        /// <summary>
         /// A message class of Model/ETIMessageStructure by its short name.
         /// </summary>
         private static Type MessageType(string className)

@@ -397,7 +397,7 @@ namespace CommonFrontEnd.SharedMemories
                             short Compress = BitConverter.ToInt16(Packet, 0);
                             if (Compress == -1)
                             {
-                                MainWindowVM.InstLogging(Packet, ReplyType.Rec);
+                                InstLogging(Packet, ReplyType.Rec);
 
                                 Totmslen = BitConverter.ToInt32(Packet, 4);
                                 // The encrypted part skips the 8-byte header and 12 more bytes,
@@ -428,7 +428,7 @@ namespace CommonFrontEnd.SharedMemories
                                 List<byte> fullByte = new List<byte>();
                                 fullByte.AddRange(Packet);
                                 fullByte.InsertRange(0, BitConverter.GetBytes(fullByte.Count));
-                                MainWindowVM.InstLogging(fullByte.ToArray(), ReplyType.Rec);
+                                InstLogging(fullByte.ToArray(), ReplyType.Rec);
                             }
                             #endregion Logging
                         }
@@ -449,7 +449,7 @@ namespace CommonFrontEnd.SharedMemories
                                 lock (ReplyQueue)
                                 {
                                     ReplyQueue.Enqueue(Packet);
-                                    if (MainWindowVM.GetInstance.LoggingOrder == LogLevel.Debug.ToString())
+                                    if (LoggingOrder == LogLevel.Debug.ToString())
                                     {
                                         Global.StopwatchUtility.LogMessage(nInstMsgType.ToString() + ": Reply enQ: Len: " + Packet.Length.ToString());
                                     }
@@ -461,7 +461,7 @@ namespace CommonFrontEnd.SharedMemories
                             lock (ReplyQueue)
                             {
                                 ReplyQueue.Enqueue(Packet);
-                                if (MainWindowVM.GetInstance.LoggingOrder == LogLevel.Debug.ToString())
+                                if (LoggingOrder == LogLevel.Debug.ToString())
                                 {
                                     Global.StopwatchUtility.LogMessage(nInstMsgType.ToString() + ": Reply enQ: Len: " + Packet.Length.ToString());
                                 }

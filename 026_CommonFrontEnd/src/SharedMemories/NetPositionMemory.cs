@@ -62,10 +62,13 @@ namespace CommonFrontEnd.SharedMemories
             // The lock object passed here is the one every writer must take when it changes this
             // collection. Passing a different object would let the binding engine and a writer
             // touch the collection at the same time.
+            ScreenUpdate(() =>
+            {
             System.Windows.Data.BindingOperations.EnableCollectionSynchronization(NetPositionCWDataCollection, collectionCWLockObject);
             System.Windows.Data.BindingOperations.EnableCollectionSynchronization(NetPositionSWDataCollection, collectionSWLockObject);
             System.Windows.Data.BindingOperations.EnableCollectionSynchronization(NetPositionSWCWDataCollection, collectionSWCWLockObject);
             System.Windows.Data.BindingOperations.EnableCollectionSynchronization(NetPositionCWSWDataCollection, collectionCWSWLockObject);
+            });
         }
 
         #endregion Initialize

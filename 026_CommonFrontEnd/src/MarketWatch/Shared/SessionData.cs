@@ -44,10 +44,11 @@ namespace MarketWatch.Shared
         public uint SESSIONID_MULTIPLIER { get; set; }
         public string UpTrendColorGlobal { get; set; }
         public string DownTrendColorGlobal { get; set; }
-        private Color upTrendHexa;
-        private Color downTrendHexa;
-        public Color UpTrendHexa { get => instance.upTrendHexa; set => instance.upTrendHexa = value; }
-        public Color DownTrendHexa { get => instance.downTrendHexa; set => instance.downTrendHexa = value; }
+        // Kept boxed, so that the class loads where WPF's Color type can't (Mono).
+        private object upTrendHexa;
+        private object downTrendHexa;
+        public Color UpTrendHexa { get => (Color)(instance.upTrendHexa ?? default(Color)); set => instance.upTrendHexa = value; }
+        public Color DownTrendHexa { get => (Color)(instance.downTrendHexa ?? default(Color)); set => instance.downTrendHexa = value; }
         public int InstSFTPTime { get; set; }
         public uint LakhInPaise { get; set; } = 1000000000;
 

@@ -337,6 +337,8 @@ namespace CommonFrontEnd.Processor.Order
                                     RemoveFromDummyOrderMemory(objOrder.MessageTag);
                                 // Rejection text is pushed to the ATP popup only while that window
                                 // exists.
+                                CommonFunctions.ScreenUpdate(() =>
+                                {
                                 if (objOrder.ScreenId == (int)Global.ScreenId.ATP_WindowId)
                                 {
                                     if (ATP_PopupVM.thisATP_Window != null)
@@ -345,6 +347,7 @@ namespace CommonFrontEnd.Processor.Order
                                         ATP_PopupVM.GetInstance.DisplayMsgOnATP(true);
                                     }
                                 }
+                                });
                                 TaskMediator.OrderDummyMemory(objOrder, objOrder.ReplyText);
                             }
                         }
@@ -374,6 +377,8 @@ namespace CommonFrontEnd.Processor.Order
                                     PopulateBatchOrderOnResponse(objOrder);
                                 if (objOrder.IsBatchOrder && !objOrder.IsBatchOrderRetry)
                                     RemoveFromDummyOrderMemory(objOrder.MessageTag);
+                                CommonFunctions.ScreenUpdate(() =>
+                                {
                                 if (objOrder.ScreenId == (int)Global.ScreenId.ATP_WindowId)
                                 {
                                     if (ATP_PopupVM.thisATP_Window != null)
@@ -382,6 +387,7 @@ namespace CommonFrontEnd.Processor.Order
                                         ATP_PopupVM.GetInstance.DisplayMsgOnATP(true);
                                     }
                                 }
+                                });
                                 TaskMediator.OrderDummyMemory(objOrder, objOrder.ReplyText);
                             }
                         }
@@ -393,6 +399,8 @@ namespace CommonFrontEnd.Processor.Order
 
                         // BOW orders with no actor take the part of the BOW user id before the
                         // first '-', in upper case. For example, "ab-01" becomes "AB".
+                        CommonFunctions.ScreenUpdate(() =>
+                        {
                         if(objOrder.IsBOWOrder && string.IsNullOrEmpty(objOrder.ActionBy))
                         {
                             if(LoginScreenVM.GETInstanceLogin.BOWUserID.Contains('-'))
@@ -404,6 +412,7 @@ namespace CommonFrontEnd.Processor.Order
                                 objOrder.ActionBy = LoginScreenVM.GETInstanceLogin.BOWUserID.ToUpper();
                             }
                         }
+                        });
 
                         strDictKey = string.Format(Constants.OrderDictKeyFormat, objOrder.ScripCode, objOrder.OrderId);
                         // An amend reply whose key already exists in the order book shows an error
@@ -411,14 +420,17 @@ namespace CommonFrontEnd.Processor.Order
                         if (MemoryManager.OrderDictionary.ContainsKey(strDictKey) && objOrder.OrderAction == Constants.AmendOrder)
                         {
                             ShowOrderExistMessage();
-                            MainWindowVM.ExitApplication();
+                            CommonFunctions.ScreenUpdate(() => MainWindowVM.ExitApplication());
                         }
 
                         // The stop-loss and OCO entry buttons are re-enabled on every non-odd-lot
                         // reply, whether it succeeded or failed.
+                        CommonFunctions.ScreenUpdate(() =>
+                        {
                         OrderEntryVM.GetInstance.SLMarketbtnEnability = true;//TASK18012017
                         OrderEntryVM.GetInstance.SLLimitbtnEnability = true;//TASK18012017
                         OrderEntryVM.GetInstance.btnOCOLimitEnability = true;//TASK18012017
+                        });
                         if (objOrder.ReplyCode == Constants.Success)
                         {
                             // Market-protection limit orders are booked as StopExist. All other
@@ -473,9 +485,12 @@ namespace CommonFrontEnd.Processor.Order
                     }
                     else
                     {
+                        CommonFunctions.ScreenUpdate(() =>
+                        {
                         OrderEntryVM.GetInstance.SLMarketbtnEnability = true;//TASK18012017
                         OrderEntryVM.GetInstance.SLLimitbtnEnability = true;//TASK18012017
                         OrderEntryVM.GetInstance.btnOCOLimitEnability = true;//TASK18012017
+                        });
                         objOrder = CreateOrderObjectOnSuccess(oOrderReply);
                         objOrder.InternalOrderStatus = OrderExecutionStatus.Deleted.ToString();
                         if (objOrder.IsBatchOrder)
@@ -499,7 +514,7 @@ namespace CommonFrontEnd.Processor.Order
                     if (objOrder.OrderAction != null)
                     {
                         TakeActionOnReplyCode(objOrder);
-                        if (MainWindowVM.GetInstance.LoggingOrder == Constants.YES)
+                        if (MemoryManager.LoggingOrder == Constants.YES)
                         {
                             StopwatchUtility.LogMessage(objOrder.OrderKey + Constants.UNDERSCORE + objOrder.OrderType);
                         }
@@ -510,7 +525,7 @@ namespace CommonFrontEnd.Processor.Order
                     // reply.
                     if (objOrder.ScreenId == (int)Global.ScreenId.TimeBasedSlicing_WindowId)
                     {
-                        MainWindowVM.TimeBasedSlicingAutoResetEvent.Set();
+                        CommonFunctions.ScreenUpdate(() => MainWindowVM.TimeBasedSlicingAutoResetEvent.Set());
                     }
 
                     // Trades parked before their order was known are rechecked against the key
@@ -521,6 +536,8 @@ namespace CommonFrontEnd.Processor.Order
                         CheckOnlineParkedTradesMemoryWithOrders(strDictKey);
                     }
 
+                    CommonFunctions.ScreenUpdate(() =>
+                    {
                     if (objOrder.IsBatchOrder)
                     {
                         // Once a batch has been stopped, each later batch reply resets the batch
@@ -545,7 +562,8 @@ namespace CommonFrontEnd.Processor.Order
                                 BatchOrderVM.GetInstance.AutoSubmitBatchBackGroundThread.Abort();
                         }
                     }
-                    MainWindowVM.WriteLogFiles((int)EventsListener.NORMAL_RESPONSE_MESSAGE, null, null, objOrder);
+                    });
+                    CommonFunctions.ScreenUpdate(() => MainWindowVM.WriteLogFiles((int)EventsListener.NORMAL_RESPONSE_MESSAGE, null, null, objOrder));
                     // BOW orders are also appended to the BOW CSV log after the normal response
                     // log.
                     if (objOrder.IsBOWOrder)

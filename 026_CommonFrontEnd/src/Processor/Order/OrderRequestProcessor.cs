@@ -105,7 +105,7 @@ namespace CommonFrontEnd.Processor.Order
             bool result = true;
             try
             {
-                if (MainWindowVM.GetInstance.LoggingOrder == MainWindowVM.LoadingScreenLog.ON)
+                if (MemoryManager.LoggingOrder == MainWindowVM.LoadingScreenLog.ON)
                 {
                     StopwatchUtility.LogMessage("When once the Submitt button had been clicked");
                 }
@@ -115,6 +115,9 @@ namespace CommonFrontEnd.Processor.Order
                 if (!CommonFunctions.ValidateLimit("ValidateLimit", oOrderModel.Mode, Limit.ORDAUD,
                     oOrderModel.Segment, oOrderModel)) //check in order audit memory
                 {
+                    // The screens are put back in a step of their own (see ScreenUpdate).
+                    CommonFunctions.ScreenUpdate(() =>
+                    {
                     #region Batch Order
                     if (oOrderModel.IsBatchOrder)
                     {
@@ -132,7 +135,7 @@ namespace CommonFrontEnd.Processor.Order
                         // batch rows after one has been rejected.
                         if (BatchOrderVM.GetInstance.AutoSubmitBatchBackGroundThread != null && BatchOrderVM.GetInstance.AutoSubmitBatchBackGroundThread.IsAlive)
                             BatchOrderVM.GetInstance.AutoSubmitBatchBackGroundThread.Abort();
-                        if (MainWindowVM.GetInstance.LoggingOrder == MainWindowVM.LoadingScreenLog.ON)
+                        if (MemoryManager.LoggingOrder == MainWindowVM.LoadingScreenLog.ON)
                         {
                             StopwatchUtility.LogMessage("When Move cursor to Order Entry");
                         }
@@ -172,11 +175,12 @@ namespace CommonFrontEnd.Processor.Order
                         cvm.IsViewReply = true;
                         cvm.ErrorMsg = oOrderModel.ReplyText;
                     }
+                    });
                     return false;
                 }
                 EorderBaseRequest EorderBase = orderRqProc.ConvertRequest(oOrderModel); //Process the equest
 
-                if (MainWindowVM.GetInstance.LoggingOrder == MainWindowVM.LoadingScreenLog.ON)
+                if (MemoryManager.LoggingOrder == MainWindowVM.LoadingScreenLog.ON)
                 {
                     StopwatchUtility.LogMessage("Sending request once backend received all data");
                 }
@@ -222,7 +226,7 @@ namespace CommonFrontEnd.Processor.Order
             bool result = true;
             try
             {
-                if (MainWindowVM.GetInstance.LoggingOrder == MainWindowVM.LoadingScreenLog.ON)
+                if (MemoryManager.LoggingOrder == MainWindowVM.LoadingScreenLog.ON)
                 {
                     StopwatchUtility.LogMessage("When once the Submitt button had been clicked");
                 }

@@ -38,14 +38,14 @@ namespace CommonFrontEnd.Processor.Trade
                 ETraderTradeUMS oTraderTrade = new ETraderTradeUMS();
                 oTraderTrade = (oEBaseTradeReply as ETraderTradeUMS);
 
-                MainWindowVM.objLogOnStatus[GlobalDataManager.GETInstance.SegmentIndex].TradesDwnldCount += (int)oTraderTrade.NoOfRecords;
+                CommonFunctions.ScreenUpdate(() => MainWindowVM.objLogOnStatus[GlobalDataManager.GETInstance.SegmentIndex].TradesDwnldCount += (int)oTraderTrade.NoOfRecords);
                 GlobalDataSource.GetInstance.TradeDownloadCount += (int)oTraderTrade.NoOfRecords;
             }
             else if (controller.Key == (int)ControllerIDEnum.Admin_UnderlyingTrade_UMSReply)
             {
                 EAdminTradeUMS oAdminTrade = new EAdminTradeUMS();
                 oAdminTrade = (oEBaseTradeReply as EAdminTradeUMS);
-                MainWindowVM.objLogOnStatus[GlobalDataManager.GETInstance.SegmentIndex].TradesDwnldCount += (int)oAdminTrade.NoOfRecords;
+                CommonFunctions.ScreenUpdate(() => MainWindowVM.objLogOnStatus[GlobalDataManager.GETInstance.SegmentIndex].TradesDwnldCount += (int)oAdminTrade.NoOfRecords);
                 GlobalDataSource.GetInstance.TradeDownloadCount += (int)oAdminTrade.NoOfRecords;
             }
         }
@@ -289,8 +289,11 @@ namespace CommonFrontEnd.Processor.Trade
                                 // trade log. The online trader branch does not do this.
                                 if (structTradeUMS.OrderType == "OL")
                                 {
+                                    CommonFunctions.ScreenUpdate(() =>
+                                    {
                                     MainWindowVM.AddOddLotUMSInMemory.Add(structTradeUMS);
                                     MainWindowVM.WriteLogFiles("Trade", structTradeUMS, null, null);
+                                    });
                                 }
                             }
                         }
@@ -534,8 +537,11 @@ namespace CommonFrontEnd.Processor.Trade
 
                                 if (structTradeUMS.OrderType == "OL")
                                 {
+                                    CommonFunctions.ScreenUpdate(() =>
+                                    {
                                     MainWindowVM.AddOddLotUMSInMemory.Add(structTradeUMS);
                                     MainWindowVM.WriteLogFiles("Trade", structTradeUMS, null, null);
+                                    });
                                 }
                             }
                         }
@@ -664,8 +670,11 @@ namespace CommonFrontEnd.Processor.Trade
 
                                 if (structTradeUMS.OrderType == "OL")
                                 {
+                                    CommonFunctions.ScreenUpdate(() =>
+                                    {
                                     MainWindowVM.AddOddLotUMSInMemory.Add(structTradeUMS);
                                     MainWindowVM.WriteLogFiles("Trade", structTradeUMS, null, null);
+                                    });
                                 }
                             }
                         }

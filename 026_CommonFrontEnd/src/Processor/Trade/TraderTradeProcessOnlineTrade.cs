@@ -35,7 +35,7 @@ namespace CommonFrontEnd.Processor.Trade
                         CommonFunctions.GetSegmentID(tradeUms.ScripCode), tradeUms);
 
             CommonFrontEnd.Global.UtilityTradeDetails.Onlinetrade = true;
-            CommonFrontEnd.ViewModel.MainWindowVM.WriteLogFiles(LineCapabilities.Version46.More(), tradeUms, null, null);
+            CommonFunctions.ScreenUpdate(() => CommonFrontEnd.ViewModel.MainWindowVM.WriteLogFiles(LineCapabilities.Version46.More(), tradeUms, null, null));
 
             string strKey = string.Format("{0}_{1}_{2}", tradeUms.ScripCode, tradeUms.TradeID, tradeUms.BSFlag);
             // HashSet.Add returns false for a key already present, so a repeated confirmation with
@@ -50,6 +50,8 @@ namespace CommonFrontEnd.Processor.Trade
                 // Count - 1 is the entry just added.
                 MemoryManager.TradeMemoryConDict.TryAdd(MemoryManager.TradeMemoryConDict.Count, tradeUms);
                 ProcessOnlineTradeNew(tradeUms);
+                CommonFunctions.ScreenUpdate(() =>
+                {
                 if (tradeUms.IsInstTrade)
                 {
                     // Count - 1 here is the index of the trade added above, which links the
@@ -90,6 +92,7 @@ namespace CommonFrontEnd.Processor.Trade
                         MemoryManager.SendInstituteTraderTradeRequest(MemoryManager.TradeMemoryConDict.Count - 1, -1, 1);
                     }
                 }
+                });
             }
 
 
@@ -111,10 +114,13 @@ namespace CommonFrontEnd.Processor.Trade
                 // values move into Prev before new ones are written at the end of this method.
                 if (MasterSharedMemory.objScripMasterDictAll[oTradeUMS.ScripCode].statergyID == -1)
                 {
+                    CommonFunctions.ScreenUpdate(() =>
+                    {
                     ViewModel.MainWindowVM.Prev = ViewModel.MainWindowVM.Next;
                     ViewModel.TradeTicker.TradeTickerVM.GetInstance.Prev = ViewModel.TradeTicker.TradeTickerVM.GetInstance.Next;
                     ViewModel.MainWindowVM.TradeTickerTextPrv = ViewModel.MainWindowVM.TradeTickerTextNext;
                     ViewModel.TradeTicker.TradeTickerVM.GetInstance.TradeTickerTextPrv = ViewModel.TradeTicker.TradeTickerVM.GetInstance.TradeTickerTextNext;
+                    });
                 }
 
                 if (MemoryManager.OrderDictionary.ContainsKey(orderKey))
@@ -161,6 +167,8 @@ namespace CommonFrontEnd.Processor.Trade
 
                 if (MasterSharedMemory.objScripMasterDictAll[oTradeUMS.ScripCode].statergyID == -1)
                 {
+                    CommonFunctions.ScreenUpdate(() =>
+                    {
                     var tradeTickerWindow = Application.Current.Windows.OfType<View.TradeTicker.TradeTicker>().FirstOrDefault();
 
                     // Opens the ticker window if none is open so that the new values are shown.
@@ -198,6 +206,7 @@ namespace CommonFrontEnd.Processor.Trade
                         ViewModel.MainWindowVM.TradeTickerTextNext = oTradeUMS.ScripID + ": " + oTradeUMS.LastQty.ToString() + "@ " + oTradeUMS.RateInRupeesString;
                         ViewModel.TradeTicker.TradeTickerVM.GetInstance.TradeTickerTextNext = oTradeUMS.ScripID + ": " + oTradeUMS.LastQty.ToString() + "@ " + oTradeUMS.RateInRupeesString;
                     }
+                    });
                 }
             }
         }

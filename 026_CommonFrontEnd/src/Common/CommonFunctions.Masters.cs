@@ -196,9 +196,13 @@ namespace CommonFrontEnd.Common
             return Holds(MasterSharedMemory.objMastertxtDictBaseNSE, scripCode) && !Holds(MasterSharedMemory.objMastertxtDictBaseZALVITRO, scripCode) ? "NSE" : "ZALVITRO";
         }
 
+        /// <summary>
+        /// The current settlement ("type/number", as the settlement master gives it and the trade
+        /// processors split it), which the memory manager keeps in the session.
+        /// </summary>
         public static string GetSettlementNo(long scripCode)
         {
-            return SIngletonClass.GETInstance.TodaysDateTime.ToString("yyyyMMdd");
+            return SIngletonClass.GETInstance.SettlementNo;
         }
 
         public static string GetStrikePrice(long scripCode, string exchange, string segment)

@@ -7,6 +7,7 @@ using System.Windows.Threading;
 using CommonFrontEnd.Controller;
 using CommonFrontEnd.Model;
 using CommonFrontEnd.Model.Order;
+using CommonFrontEnd.Model.Trade;
 using CommonFrontEnd.Processor;
 using CommonFrontEnd.Processor.Order;
 using CommonFrontEnd.SharedMemories;
@@ -43,6 +44,8 @@ namespace CommonFrontEnd.Tests
             {
                 Screens = Dispatcher.CurrentDispatcher;
                 MemoryManager.InitializeDefaultMemory();
+                // The trader's role, as the login screen sets it before the logon (AssignRole).
+                MarketWatch.Shared.SessionData.GETInstance.Role = Common.Enumerations.Role.Trader.ToString();
                 MemoryManager.AsynchronousClient.StartClient();
                 new ReceiverController().ReceiveMessage();
                 started.Set();
@@ -138,6 +141,28 @@ namespace CommonFrontEnd.Tests
             OrderModel deleted = Send(delete);
             Assert.Equal(0, deleted.ReplyCode);
             Assert.Equal("Deleted", deleted.InternalOrderStatus);
+        }
+
+        [Fact]
+        public void CrossingOrdersTradeAndEachSidesTradeReachesTheTradeMemory()
+        {
+            OrderModel buy = Order(10), sell = Order(10);
+            buy.ScripCode = sell.ScripCode = 532540;
+            sell.BuySellIndicator = "S";
+            string[] numbers = new[] { Send(buy), Send(sell) }
+                .Select(sent => MemoryManager.OrderDictionary.Values.Single(o => o.MessageTag == sent.MessageTag).OrderNumber).ToArray();
+
+            TradeUMS[] trades = null;
+            for (int wait = 0; wait < 100 && (trades == null || trades.Length < 2); wait++)
+            {
+                Thread.Sleep(100);
+                trades = MemoryManager.TradeMemoryConDict.Values.OfType<TradeUMS>().Where(t => t.ScripCode == 532540).ToArray();
+            }
+
+            Assert.Equal(2, trades.Length);
+            Assert.Equal(numbers, trades.OrderBy(t => t.BSFlag).Select(t => t.TransactionId.ToString()));
+            Assert.All(trades, t => Assert.Equal(10, t.LastQty));
+            Assert.Equal(trades[0].TradeID, trades[1].TradeID);
         }
 
         [Fact]

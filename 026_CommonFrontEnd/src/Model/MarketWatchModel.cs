@@ -23,6 +23,13 @@ namespace CommonFrontEnd.Model
         public static Brush TLineRowBgColor { get; set; }
         public static Brush FGColorQtyRateLTP { get; set; }
         public static Brush FGColorOtherColumn { get; set; }
+        // The flash cells' text colours and the column headers' colours, which the hosting market
+        // watch sets from its colour settings.
+        public static Brush UptrendFlashFG { get; set; }
+        public static Brush DowntrendFlashFG { get; set; }
+        public static Brush NoChangeFlashFG { get; set; }
+        public static Brush ColumnHeaderBG { get; set; }
+        public static Brush ColumnHeaderFG { get; set; }
 
         public event PropertyChangedEventHandler PropertyChanged;
 

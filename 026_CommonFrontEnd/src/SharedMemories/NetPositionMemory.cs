@@ -42,6 +42,19 @@ namespace CommonFrontEnd.SharedMemories
 
         #endregion Lock Objects
 
+        /// <summary>
+        /// The positions and trades that the trade processors work out (UMSProcessor's events) are
+        /// handed to these memories, once.
+        /// </summary>
+        static NetPositionMemory()
+        {
+            Processor.UMSProcessor.OnTradeReceivedCW += UpdateClientNetPosition;
+            Processor.UMSProcessor.OnTradeReceivedSW += UpdateScripNetPosition;
+            Processor.UMSProcessor.OnTradeReceivedSWD += UpdateScripNetPositionDetail;
+            Processor.UMSProcessor.OnTradeReceivedCWSWD += UpdateCWSWDNetPosition;
+            Processor.UMSProcessor.OnTradeReceivedTrader += UpdateTraderTradeData;
+        }
+
 
 
 

@@ -1,6 +1,8 @@
 using CommonFrontEnd.Common;
 using CommonFrontEnd.Model.Order;
+using CommonFrontEnd.Processor.Order;
 using CommonFrontEnd.SharedMemories;
+using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
 using System.Linq;
@@ -48,6 +50,32 @@ namespace CommonFrontEnd.ViewModel.Order
                 if (!string.IsNullOrEmpty(order.OrderKey)) PendingOrderKeyInfo[order.OrderKey] = order;
             }
             Pendingcount = PendingOrders.Count;
+            OrderProcessor.OnOrderResponseReceived += OrderResponseReceived;
+        }
+
+        /// <summary>
+        /// An order's reply or trade keeps it in the book while it is live at the exchange with a
+        /// quantity pending; any other state takes it out.
+        /// </summary>
+        private void OrderResponseReceived(object data, string internalOrderStatus)
+        {
+            OrderModel order = data as OrderModel;
+            if (order == null)
+                return;
+            Action update = () =>
+            {
+                RemoveOrderFromCollection(order);
+                if (order.PendingQuantity > 0 && (internalOrderStatus == Enumerations.OrderExecutionStatus.Exits.ToString() || internalOrderStatus == Enumerations.OrderExecutionStatus.StopExist.ToString()))
+                {
+                    PendingOrders.Add(order);
+                    if (!string.IsNullOrEmpty(order.OrderKey)) PendingOrderKeyInfo[order.OrderKey] = order;
+                    Pendingcount = PendingOrders.Count;
+                }
+            };
+            if (System.Windows.Application.Current?.Dispatcher != null && !System.Windows.Application.Current.Dispatcher.CheckAccess())
+                System.Windows.Application.Current.Dispatcher.BeginInvoke(update);
+            else
+                update();
         }
 
         public void RemoveOrderFromCollection(OrderModel order)

@@ -42,6 +42,19 @@ namespace CommonFrontEnd.SharedMemories
 
         #endregion Lock Objects
 
+        /// <summary>
+        /// The positions and trades that the trade processors work out (UMSProcessor's events) are
+        /// handed to these memories, once.
+        /// </summary>
+        static NetPositionMemory()
+        {
+            Processor.UMSProcessor.OnTradeReceivedCW += UpdateClientNetPosition;
+            Processor.UMSProcessor.OnTradeReceivedSW += UpdateScripNetPosition;
+            Processor.UMSProcessor.OnTradeReceivedSWD += UpdateScripNetPositionDetail;
+            Processor.UMSProcessor.OnTradeReceivedCWSWD += UpdateCWSWDNetPosition;
+            Processor.UMSProcessor.OnTradeReceivedTrader += UpdateTraderTradeData;
+        }
+
 
 
 
@@ -62,10 +75,13 @@ namespace CommonFrontEnd.SharedMemories
             // The lock object passed here is the one every writer must take when it changes this
             // collection. Passing a different object would let the binding engine and a writer
             // touch the collection at the same time.
+            ScreenUpdate(() =>
+            {
             System.Windows.Data.BindingOperations.EnableCollectionSynchronization(NetPositionCWDataCollection, collectionCWLockObject);
             System.Windows.Data.BindingOperations.EnableCollectionSynchronization(NetPositionSWDataCollection, collectionSWLockObject);
             System.Windows.Data.BindingOperations.EnableCollectionSynchronization(NetPositionSWCWDataCollection, collectionSWCWLockObject);
             System.Windows.Data.BindingOperations.EnableCollectionSynchronization(NetPositionCWSWDataCollection, collectionCWSWLockObject);
+            });
         }
 
         #endregion Initialize

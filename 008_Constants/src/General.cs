@@ -987,6 +987,9 @@ namespace Constants
         public const String MTM_OVER_VALUE_NRML = "3";
         public const String MULTILEG_ENTRY_CONTROL_ = "MULTILEG_ENTRY_CONTROL_";
         public const String MULTI_PARTICIPANT_CHK_ENABLED = "Y";
+        // The pro-client arrow of the auction order screens: shown for the user, and chosen.
+        public static bool ISPROARROW_USER_ENABLED;
+        public static bool ISPROARROW_SELECTED_ARROWENABLED;
         public const String MW_COLUMNS_NAME = "MW_COLUMNS_NAME";
         public const String MW_COLUMN_FORMULA_FIELD_ID = "MW_COLUMN_FORMULA_FIELD_ID";
         public const String MW_COLUMN_IS_FREEZE = "MW_COLUMN_IS_FREEZE";

@@ -28,6 +28,15 @@ public static class StringConstants
 	public const string CAGRREPORT = "CAGR Report";
 	public const string LOANREPORT = "Loan Report";
 	public const string STYLEBOX = "Style Box";
+	// The blank strike price of a contract read from a scrip file.
+	public const string STR_ZERO = "0";
+	// The web sites a market watch's corporate information items name (frmCorporateInfo's actions).
+	public const string ZALVITROIndia = nameof(ZALVITROIndia);
+	public const string MoneyControl = nameof(MoneyControl);
+	public const string ICICIDirect = nameof(ICICIDirect);
+	public const string IIFL = nameof(IIFL);
+	public const string EquityIntelligenceCap = nameof(EquityIntelligenceCap);
+	public const string AnnualReports = nameof(AnnualReports);
 	public const string COMPOUNDINTERESTREPORT = "Compound Interest Report";
 	public const string STUDIESININDICATORS = "Studies in Indicators";
 	public const string PROFILEDIALOG = "Profile";

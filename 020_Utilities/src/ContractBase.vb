@@ -14,6 +14,13 @@ Public MustInherit Class ContractBase
     Public MustOverride Shadows ReadOnly Property IsSpreadContract() As Boolean
 
     Public Property CompanyName As String
+
+    ''' <summary>The contract's kind as the order book reads it: "C/E" for an option (one with an option type), else "FUT".</summary>
+    Public ReadOnly Property FutOpt As String
+        Get
+            Return If(String.IsNullOrWhiteSpace(OptionType), "FUT", "C/E")
+        End Get
+    End Property
     Public Property Series As String
     Public Property NegativeFlag As String
     Public Property SCFIELD3 As String

@@ -18,6 +18,8 @@ Public Class ZALVITROContract
     Public Property FreezeQty As String
 
     Public Property ProductType As String
+    ''' <summary>A free field of the contract that the order window's title shows after its name.</summary>
+    Public Property Field3 As String = String.Empty
 
     Public Overrides ReadOnly Property DisplayStrikePrice As Double
         Get

@@ -56,6 +56,12 @@ Public Class MultiLegMW
     Public Property StopForeGroundBorederFill As Boolean
     Public Property ReqCommaInMWValues As Boolean
     Public Property DisallowEventsOnControl As Boolean
+    ''' <summary>Settings the hosting window gives the grid: header picture and spacing, the scroll bar check, the decimals of highlighted prices, and whether the next Delete removes several rows.</summary>
+    Public Property ColumnHeaderImage As Boolean
+    Public Property ColumnHeaderSpacing As Integer
+    Public Property ForceScrollBarCheck As Boolean
+    Public Property HighlightedDecimal As Double
+    Public Property mlbnDeleteMultiple As Boolean
 
     Public Property GridFont As Font = New Font(FontFamily.GenericSansSerif, 8.25!)
     Public Property GridBGColor As Color = Color.Black
@@ -294,7 +300,7 @@ Public Class MultiLegMW
                 Case Else
                     lobjFill = lobjBack : lobjFont = lobjFore
             End Select
-            If FillStyle = GridConstants.FillStyleBorder.FILLBACKGROUND AndAlso lobjFill <> lobjBack AndAlso Not StopBackGroundFill Then
+            If (FillStyle = GridConstants.FillStyleBorder.FILLBACKGROUND OrElse FillStyle = GridConstants.FillStyleBorder.Both) AndAlso lobjFill <> lobjBack AndAlso Not StopBackGroundFill Then
                 lobjBack = lobjFill
                 If Not StopForeGroundFill Then lobjFore = CellUpFillFGColor
             ElseIf Not StopForeGroundFontFill Then
@@ -304,7 +310,7 @@ Public Class MultiLegMW
         Using lobjBrush As New SolidBrush(lobjBack)
             pobjGraphics.FillRectangle(lobjBrush, pobjBounds)
         End Using
-        If FillStyle = GridConstants.FillStyleBorder.FILLBORDER AndAlso lobjData IsNot Nothing AndAlso lobjFore <> GridFGColor AndAlso Not (StopBackGroundBorderFill OrElse StopForeGroundBorederFill) Then
+        If (FillStyle = GridConstants.FillStyleBorder.FILLBORDER OrElse FillStyle = GridConstants.FillStyleBorder.Both) AndAlso lobjData IsNot Nothing AndAlso lobjFore <> GridFGColor AndAlso Not (StopBackGroundBorderFill OrElse StopForeGroundBorederFill) Then
             Using lobjBorder As New Pen(lobjFore, 2)
                 pobjGraphics.DrawRectangle(lobjBorder, Rectangle.Inflate(pobjBounds, -1, -1))
             End Using

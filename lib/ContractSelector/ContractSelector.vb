@@ -180,7 +180,11 @@ Namespace ContractSelector
             ExpiryDates = mobjUtilityScip.GetExpiryDates(mintExchangeId, mintMarketId, Symbol, InstrumentName)
         End Sub
 
+        ''' <summary>Raised when the chosen expiry date changes.</summary>
+        Public Event ExpiryDateValueChanged As EventHandler
+
         Private Sub ExpiryDateChanged()
+            If Not DoNotFireAnyEvents Then RaiseEvent ExpiryDateValueChanged(Me, EventArgs.Empty)
             If DoNotFireAnyEvents OrElse Not String.Equals(ChangeStrikeNOptionOnExpiryDate, "True", StringComparison.OrdinalIgnoreCase) Then Return
             SetStrikePrices()
         End Sub

@@ -150,7 +150,10 @@ namespace Constant
         {
             ONLYFONTCOLOR = 0, //Update only the font color
             FILLBORDER = 1,       //Change the color of the font as well as fill the borders
-            FILLBACKGROUND = 2    //Change the color of the font as well as fill the background of cell
+            FILLBACKGROUND = 2,    //Change the color of the font as well as fill the background of cell
+            Both = 3,             // fill the border and the background of a changed cell
+            Even = 4,             // the market watch's shading items: even and uneven shading
+            Uneven = 5
         }
 
         /// <summary>

@@ -27,7 +27,8 @@ Namespace UtilitiesHelper
             {"5|3", "MCXContract"}, {"5|4", "MCXCurrencyContract"}, {"3|3", "NCDEXContract"},
             {"4|3", "NMCEContract"}, {"2|4", "NSECurrencyContract"}, {"8|3", "DGCXContract"},
             {"7|4", "ZALVITROCurrencyContract"}, {"1|6", "SLBContract"}, {"1|8", "BOND"},
-            {"1|9", "DEBTT0Contract"}, {"1|10", "ITPContract"}}
+            {"1|9", "DEBTT0Contract"}, {"1|10", "ITPContract"},
+            {"2|200", "NSEContract"}, {"2|400", "NSECurrencyContract"}}
 
         Private Sub New()
             InitializeCollections()

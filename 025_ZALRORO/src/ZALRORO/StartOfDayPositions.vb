@@ -143,7 +143,7 @@ Public Class CurrentMarketByPrice
 End Class
 
 ''' <summary>The orders of the day as the local database sees them.</summary>
-Public Class Order
+Partial Public Class Order
     ''' <summary>The server's trading date; day numbers of an order count from it.</summary>
     Public Shared SERVER_DATE As Date = Date.Today
 
@@ -200,7 +200,7 @@ Public Class Order
 End Class
 
 ''' <summary>The trades of the day as the local database sees them.</summary>
-Public Class Trade
+Partial Public Class Trade
     ''' <summary>The folder of the user's local databases; the main window sets it before each write.</summary>
     Public Shared mstrAppPath As String = System.Windows.Forms.Application.StartupPath
 

@@ -15,7 +15,9 @@ Partial Class MultiLegOrderEntryControl
 
     Friend WithEvents DisclosedVolume As New GUI.cmpTextbox
 
-    Friend enumLMMFEDealerHoliday As Object
+    Friend Enum enumLMMFEDealerHoliday
+        HOLIDAY
+    End Enum
 
     Friend WithEvents ExchangeControl As New GUI.cmpCombobox
 
@@ -89,7 +91,10 @@ Partial Class MultiLegOrderEntryControl
 
     Friend Const ISIN_CODE As String = "ISIN_CODE"
 
-    Friend LMMBid As Object() = New Object(99) {}
+    ''' <summary>The market maker's notice of a check (a holiday) on a market:id:exchange key; the client holds no such notices, so none.</summary>
+    Friend Function LMMBid(ByVal penmCheck As enumLMMFEDealerHoliday, ByVal pblnForBid As Boolean, ByVal pstrExchangeMarket As String) As String
+        Return String.Empty
+    End Function
 
     Friend NotInheritable Class Market_Commodities
         Public Const Market As String = "Market"

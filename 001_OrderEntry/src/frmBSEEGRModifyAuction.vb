@@ -64,7 +64,7 @@ Public Class frmBSEEGRModifyAuction
 
     Private Sub InitializeFormSettings()
         ' Runs after InitializeComponent, which creates the back-office control.
-        ctlBackOfficeId.LoginDetails = Constants.UserBean.ThisUserLoginDetails
+        ctlBackOfficeId.LoginDetails = gobjUtilityLoginDetails
 
     End Sub
 
@@ -104,7 +104,7 @@ Public Class frmBSEEGRModifyAuction
                 End If
                 ' With the multi-participant check on, an order for the member's own login id must
                 ' carry the own-account flag.
-                If Constants.General.MULTI_PARTICIPANT_CHK_ENABLED AndAlso UserBean.ThisUserLoginDetails.UserLoginId.Trim.ToUpper = lstrBackOfficeid.Trim.ToUpper AndAlso chkProClient.Checked = False Then
+                If Constants.General.MULTI_PARTICIPANT_CHK_ENABLED AndAlso gobjUtilityLoginDetails.UserLoginId.Trim.ToUpper = lstrBackOfficeid.Trim.ToUpper AndAlso chkProClient.Checked = False Then
                     CommonDialog.MyMessage.Show(ERR_NONPROARROW_DISABLED, Constants.General.APPLICATION_TITLE, Me.Text, CommonDialog.CustomDialogIcons.iExclamation)
                     ctlBackOfficeId.Focus()
                     Exit Sub
@@ -225,7 +225,7 @@ Public Class frmBSEEGRModifyAuction
                 ' setting is on. Without the user setting, an unchecked flag is also disabled.
                 If General.ISPROARROW_USER_ENABLED Then
                     chkProClient.Enabled = True
-                    If General.ISPROARROW_SELECTED_ARROWENABLED OrElse Constants.UserBean.ThisUserLoginDetails.IsProClient = True Then
+                    If General.ISPROARROW_SELECTED_ARROWENABLED OrElse 큕.Globals.gblnProClient = True Then
 
                         chkProClient.Checked = True
                         ' Setting Checked to the value it already holds raises no CheckedChanged,
@@ -233,7 +233,7 @@ Public Class frmBSEEGRModifyAuction
                         ' with the flag.
                         chkProClient_CheckedChanged(Nothing, Nothing)
                     Else
-                        If Constants.UserBean.ThisUserLoginDetails.IsProClient = True Then
+                        If 큕.Globals.gblnProClient = True Then
                             chkProClient.Checked = True
                             chkProClient_CheckedChanged(Nothing, Nothing)
                         Else
@@ -242,7 +242,7 @@ Public Class frmBSEEGRModifyAuction
                         End If
                     End If
                 Else
-                    If Constants.UserBean.ThisUserLoginDetails.IsProClient = True Then
+                    If 큕.Globals.gblnProClient = True Then
                         chkProClient.Checked = True
                         chkProClient_CheckedChanged(Nothing, Nothing)
                     Else
@@ -265,10 +265,10 @@ Public Class frmBSEEGRModifyAuction
     ''' </summary>
     Private Sub chkProClient_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkProClient.CheckedChanged
         If chkProClient.Checked = True Then
-            ctlBackOfficeId.SetTxtBackOfficeId = Constants.UserBean.ThisUserLoginDetails.UserLoginId
+            ctlBackOfficeId.SetTxtBackOfficeId = gobjUtilityLoginDetails.UserLoginId
             ctlBackOfficeId.Enabled = False
         Else
-            If ctlBackOfficeId.SubUserBackOfficeId.Trim.ToUpper = Constants.UserBean.ThisUserLoginDetails.UserLoginId OrElse ctlBackOfficeId.Text.Trim.ToUpper = Constants.UserBean.ThisUserLoginDetails.UserLoginId Then
+            If ctlBackOfficeId.SubUserBackOfficeId.Trim.ToUpper = gobjUtilityLoginDetails.UserLoginId OrElse ctlBackOfficeId.Text.Trim.ToUpper = gobjUtilityLoginDetails.UserLoginId Then
                 ctlBackOfficeId.SetTxtBackOfficeId = NULL_STR
             End If
             ctlBackOfficeId.Enabled = True

@@ -188,8 +188,8 @@ Partial Public Class frmDeptOrderEntryPanel
         If mblnloadcomplete Then
             ' The lookup is skipped only when the current call stack contains both the
             ' SelectedIndexChanged and the TextChanged names.
-            If Not trace.ToString().Contains(Form.ComboBox.SelectedIndexChanged.Name) OrElse _
-                 Not trace.ToString().Contains(Form.ComboBox.TextChanged.Name) Then
+            If Not trace.ToString().Contains(NameOf(ComboBox.SelectedIndexChanged)) OrElse _
+                 Not trace.ToString().Contains(NameOf(ComboBox.TextChanged)) Then
 
                 ' Clears the previous bond's inputs and estimates so they are never combined with
                 ' the new contract. The flag toggled inside keeps calculateEstimates from firing
@@ -272,8 +272,8 @@ Partial Public Class frmDeptOrderEntryPanel
         Dim oldSegment As String = Nothing
 
         If mblnloadcomplete Then
-            If Not trace.ToString().Contains(Form.ComboBox.SelectedIndexChanged.Name) OrElse _
-                 Not trace.ToString().Contains(Form.ComboBox.TextChanged.Name) Then
+            If Not trace.ToString().Contains(NameOf(ComboBox.SelectedIndexChanged)) OrElse _
+                 Not trace.ToString().Contains(NameOf(ComboBox.TextChanged)) Then
                 Me.clearEstimateField()
 
                 If DearlingDeskTools.DearlingDeskTools.GetMarketId(Me.cmbEnterMarket.Text) = MKT_DEBT_VALUE Then
@@ -332,8 +332,8 @@ Partial Public Class frmDeptOrderEntryPanel
         Me.mobjDeptOrderEntry = pobjDeptOrderEntry
         Me.mobjDeptOrderEntry.Mode = TradeMode.Add
 
-        If Not CommonDialog.commonDialogValues Is Nothing Then
-            Me.cntrlLoginBackOfficeId.LoginDetails = CommonDialog.commonDialogValues
+        If Not gobjUtilityLoginDetails Is Nothing Then
+            Me.cntrlLoginBackOfficeId.LoginDetails = gobjUtilityLoginDetails
         End If
 
         Me.EnableControls(True)

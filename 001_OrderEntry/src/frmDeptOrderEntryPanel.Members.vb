@@ -62,6 +62,24 @@ Partial Class frmDeptOrderEntryPanel
 
     Friend DeptOrderBuySell As Object
 
+    ''' <summary>The debt market's symbol and ISIN search boxes.</summary>
+    Friend WithEvents txtCode As New GUI.AutoCompleteTextBox
+    Friend WithEvents txtIsinSearch As New GUI.AutoCompleteTextBox
+
+    ''' <summary>
+    ''' The debt contracts of the masters (ZALVITRO, debt market): their symbols starting with a
+    ''' text (all for an empty one); the contract tables hold no ISIN column, so no ISINs.
+    ''' </summary>
+    Friend NotInheritable Class DeptContractMaster
+        Public Shared Function GetDeptSymbols(ByVal pstrStart As String) As String()
+            Return Utilities.UtilitiesHelper.UtilityScript.GetInstance.GetScriptSymbols(CInt(Constants.General.EX_ZALVITRO_VALUE), CInt(Constants.General.MKT_DEBT_VALUE)) _
+                .Where(Function(s) s.StartsWith(pstrStart, StringComparison.OrdinalIgnoreCase)).ToArray
+        End Function
+        Public Shared Function GetDeptISINs(ByVal pstrStart As String) As String()
+            Return New String() {}
+        End Function
+    End Class
+
     Friend WithEvents dtpDateTime As New DateTimePicker
 
     Friend Function GetOrderKey() As Object

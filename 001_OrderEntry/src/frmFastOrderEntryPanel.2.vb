@@ -172,7 +172,7 @@ Partial Public Class frmFastOrderEntryPanel
 
                 ' With STRING_CHECK set, the quantity stays blank, and so does the disclosed
                 ' quantity below.
-                If Globals.STRING_CHECK Then
+                If Constants.OrderEntry.blnMakePriceQtyZero Then
                     txtQty.Text = fn.EmptyString
                 Else
 

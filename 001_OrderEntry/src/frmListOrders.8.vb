@@ -1,3 +1,4 @@
+Imports PortFolioInfo = Utilities.ContractBase
 Imports System.Runtime.InteropServices
 Imports MiteVia.CommonDialog.CommonDialog
 Imports Constants

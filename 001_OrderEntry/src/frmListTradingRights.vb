@@ -26,7 +26,7 @@ Partial Public Class frmListTradingRights
         ' Must come before the next line, which sets ProfileVisible on this editor control.
         ctlListTradingRights.TradingRights = TradingRightsForm.TradingRightsControl
         ctlListTradingRights.TradingRights.ProfileVisible = fn.Constants.showProfiles
-        ctlListTradingRights.setThemeColors(UserConfiguration.Defaults.DefaultFontColorFromSkin, UserConfiguration.Defaults.DefaultBackColorFromSkin, UserConfiguration.Defaults.DefaultPrimaryBackColorFromSkin)
+        ctlListTradingRights.setThemeColors(gintFontR, gintFontG, gintFontB)
     End Sub
     ''' <summary>
     ''' The list control is told first, then the editor form.

@@ -417,9 +417,10 @@ Partial Public Class frmMDI
         objFTP.SetDownloadParameters(objCommon.PROXYPASSWORD, objCommon.PROXYUSER)
         ' Both handlers are attached before the download starts, so the first status and progress
         ' events are not missed.
-        AddHandler objFTP.EShowDownLoadStatus, AddressOf ShowDownLoadStatus
-        AddHandler objFTP.DownloadRunning, AddressOf ShowSatusOfDownload
-        Call objFTP.downloadFileTroughFtp(DTCSERVER, DTCUSERNAME, DTCPASSWORD, LATESTMASTERPATH, DTCFOLDER, LATESTMASTERDOWNLOADPATH)
+        AddHandler objFTP.DownloadRunning, AddressOf ShowDownLoadStatus
+        Dim lobjProgress As New System.ComponentModel.BackgroundWorker With {.WorkerReportsProgress = True}
+        AddHandler lobjProgress.ProgressChanged, AddressOf ShowSatusOfDownload
+        Call objFTP.downloadFileTroughFtp(DTCSERVER & "/" & DTCFOLDER, LATESTMASTERPATH, DTCUSERNAME, DTCPASSWORD, lobjProgress, LATESTMASTERDOWNLOADPATH)
     End Sub
 
     Private Sub ShowDownLoadStatus(ByVal pblnIsStartReceiving As Boolean, ByVal blnIsErrorCameWhileDownload As Boolean)

@@ -291,7 +291,6 @@ Partial Public Class frmMDI
 
     ' Objects of other front ends that this program never creates: they stay Nothing.
     Private ObjMwGlobals As Object
-    Private MessageConverter As Object
     Private ScriptDetails As Object
     Private Obtero As Object
     Private ExchangeSpecificStartup As Object

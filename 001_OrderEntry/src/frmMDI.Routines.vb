@@ -136,7 +136,7 @@ Partial Public Class frmMDI
     Private Sub OpenIndicesByQuarter(ByVal e As KeyEventArgs)
         OpenMenuWindow(Of frmListIndicesByQuarter)()
     End Sub
-    Private Sub ShowMarketMovement(ByVal e As KeyEventArgs)
+    Friend Sub ShowMarketMovement(ByVal e As KeyEventArgs)
         OpenMenuWindow(Of frmListMarketByMovement)()
     End Sub
     Private Sub OpenListMTM(ByVal e As KeyEventArgs)
@@ -229,7 +229,7 @@ Partial Public Class frmMDI
     Private Sub OpenMDIKeys(ByVal pobjKey As Object)
         ShortCutCorporateInfo(Nothing)
     End Sub
-    Private Sub OpenNetPosition(ByVal e As KeyEventArgs)
+    Friend Sub OpenNetPosition(ByVal e As KeyEventArgs)
         If 큕.Globals.gfrmNetPosition Is Nothing OrElse 큕.Globals.gfrmNetPosition.IsDisposed Then 큕.Globals.gfrmNetPosition = New frmListNetPosition()
         큕.Globals.gfrmNetPosition.Owner = Me
         큕.Globals.gfrmNetPosition.OpenNetPosition(e)
@@ -239,7 +239,7 @@ Partial Public Class frmMDI
         큕.Globals.gfrmNetPositionTradeWise.Owner = Me
         큕.Globals.gfrmNetPositionTradeWise.OpenNetPosition(e)
     End Sub
-    Private Sub OpenOrderList(ByVal e As KeyEventArgs)
+    Friend Sub OpenOrderList(ByVal e As KeyEventArgs)
         If 큕.Globals.gfrmOrders Is Nothing OrElse 큕.Globals.gfrmOrders.IsDisposed Then 큕.Globals.gfrmOrders = New frmListOrders()
         큕.Globals.gfrmOrders.Owner = Me
         큕.Globals.gfrmOrders.OpenOrderList(e)
@@ -780,6 +780,49 @@ Partial Public Class frmMDI
             End Sub)
         objThread.IsBackground = True
         objThread.Start()
+    End Sub
+#End Region
+
+#Region "The net position's broadcast task"
+    ''' <summary>
+    ''' A market watch broadcast handed to a pool thread: NotifyClosePrice keeps the scrip's close
+    ''' price (field 47) with its last traded price, also while the scrip has not traded yet.
+    ''' </summary>
+    Private Class StructureForTask
+        Public Owner As frmMDI
+        Public objNewRecordHelper As RecordSplitter.RecordHelper
+
+        Public Sub NotifyClosePrice()
+            Dim lstrClose As String = objNewRecordHelper.getField(0, 47)
+            Dim ldecClose As Decimal
+            If String.IsNullOrWhiteSpace(lstrClose) OrElse Not Decimal.TryParse(lstrClose, ldecClose) Then Return
+            Dim lstrKey As String = objNewRecordHelper.getField(0, 4) & Owner.ExWm_Seperator & objNewRecordHelper.getField(0, 2) & Owner.ExWm_Seperator & objNewRecordHelper.getField(0, 3)
+            SyncLock ZALRORO.CurrentMarketByPrice.mobjLTPDataHash.SyncRoot
+                Dim lobjValues As ZALRORO.CurrentMarketByPrice.structLTPValues
+                If ZALRORO.CurrentMarketByPrice.mobjLTPDataHash.ContainsKey(lstrKey) Then lobjValues = CType(ZALRORO.CurrentMarketByPrice.mobjLTPDataHash(lstrKey), ZALRORO.CurrentMarketByPrice.structLTPValues)
+                lobjValues.ClosePrice = ldecClose
+                ZALRORO.CurrentMarketByPrice.mobjLTPDataHash(lstrKey) = lobjValues
+            End SyncLock
+        End Sub
+    End Class
+#End Region
+
+#Region "The active market watch"
+    ''' <summary>Gives the focus back to the active market watch (after a scrip was added from the add window).</summary>
+    Public Sub SetFocusAtActiveMW()
+        If gfrmActiveMW IsNot Nothing AndAlso Not gfrmActiveMW.IsDisposed Then
+            gfrmActiveMW.Activate()
+            gfrmActiveMW.Focus()
+        End If
+    End Sub
+#End Region
+
+#Region "Bank transactions"
+    ''' <summary>Asks the server to send a bank transaction again (the bank transactions list's resend) and shows its answer.</summary>
+    Public Sub ResendBankTrans(ByVal plngTransId As Long)
+        Dim lobjReply As New RecordSplitter.RecordHelper(GetDataFromServer(Constants.BankTrans.URL_RESEND_BANK_TRANSACTIONS, _
+            New String() {Constants.BankTrans.TRANS_ID, "", ""}, New String() {CStr(plngTransId), "", ""}))
+        MyMessage.Show(lobjReply.getField(0, 1), Text, Text, If(lobjReply.getField(0, 0) = Constants.General.SUCCESS_FLAG, CustomDialogIcons.Information, CustomDialogIcons.Warning))
     End Sub
 #End Region
 

@@ -175,14 +175,14 @@ Partial Public Class frmMultiLegMW_1
                                     ' A blank strike price is passed on as zero so the lookup
                                     ' still receives a value.
                                     If lstrStrikePrice.Trim.Length = 0 Then
-                                        lstrStrikePrice = Constants.StringConstants.STR_ZERO
+                                        lstrStrikePrice = StringConstants.STR_ZERO
                                     End If
                                     ' A ZALVITRO equity line with a blank instrument carries a ZALVITRO
                                     ' scrip code in the token column.
                                     If lintExchangeId = General.EX_ZALVITRO_VALUE AndAlso lintMarketId = General.MKT_EQUITY_VALUE AndAlso larrFields(ScripFileFields.Instrument).Trim.Length = 0 Then
-                                        lobjScript = UserConfiguration.ScriptDetails.GetSecurityWithZalvitroScripCode(larrFields(ScripFileFields.Token))
+                                        lobjScript = ScripMaster.GetSecurityWithZalvitroScripCode(larrFields(ScripFileFields.Token))
                                     Else
-                                        lobjScript = UserConfiguration.ScriptDetails.GetScript(lintExchangeId, lintMarketId, larrFields(ScripFileFields.Token), larrFields(ScripFileFields.Symbol), llngExpiryDate.ToString(), lstrStrikePrice, larrFields(ScripFileFields.OptionType), larrFields(ScripFileFields.Instrument))
+                                        lobjScript = ScripMaster.GetScript(lintExchangeId, lintMarketId, larrFields(ScripFileFields.Token), larrFields(ScripFileFields.Symbol), llngExpiryDate.ToString(), lstrStrikePrice, larrFields(ScripFileFields.OptionType), larrFields(ScripFileFields.Instrument))
                                     End If
                                 End If
                             ElseIf larrFields.Length = DefaultScripFileFields.SIZE Then
@@ -190,9 +190,9 @@ Partial Public Class frmMultiLegMW_1
                                 Dim lintMarketId As Integer = CInt(SFE.GetMarketId(larrFields(DefaultScripFileFields.Market)))
                                 ' CLng throws on a non-numeric token. The catch below logs it, and
                                 ' the contracts read before that line are still added.
-                                lobjScript = UserConfiguration.ScriptDetails.GetScriptByToken(lintExchangeId, CLng(larrFields(DefaultScripFileFields.Token)), lintMarketId, False)
+                                lobjScript = ScripMaster.GetScriptByToken(lintExchangeId, CLng(larrFields(DefaultScripFileFields.Token)), lintMarketId, False)
                             ElseIf larrFields.Length = 1 Then
-                                lobjScript = UserConfiguration.ScriptDetails.GetSecurityWithZalvitroScripCode(larrFields(0))
+                                lobjScript = ScripMaster.GetSecurityWithZalvitroScripCode(larrFields(0))
                             End If
                             If Not lobjScript Is Nothing Then
                                 lobjScripts.Add(lobjScript)

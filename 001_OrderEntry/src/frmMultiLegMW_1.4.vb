@@ -122,76 +122,6 @@ Partial Public Class frmMultiLegMW_1
     End Sub
 #End Region
 
-    Public Sub UpdateMWWithBlankData(ByVal pblnMulticastConfigured As Boolean)
-        ' Rows are blanked in parallel. Each iteration resolves its own row position and walks
-        ' every column of that row.
-        Dim lcolValues = mMarketWatchHelper.MW_Datahash.Values
-        Parallel.For(0, lcolValues.Count, Sub(ln As Integer)
-                                              Dim lobjMwRef As MultiLegMW.MWRef = CType(lcolValues.Cast(Of Object)().ElementAt(ln), MultiLegMW.MWRef)
-                                              Dim llngRowToUpdate As Long
-
-                                              llngRowToUpdate = Me.MultiLegMW1.GetRowPositionOfKey(lobjMwRef.MWKey, lobjMwRef.TotalLegs)
-
-
-                                              Dim lenuCounter As New MultiLegMW.MWCellCounter
-                                              lenuCounter.Reset_Counter(Me.MultiLegMW1.MW_Columns_Array.Length)
-
-                                              For lintCounter As Integer = 0 To Me.MultiLegMW1.MW_Columns_Array.Length - 1
-                                                  lenuCounter.Increment_Counter_Col_Wise(lintCounter)
-
-                                                  Dim blnBlue As Boolean = pblnMulticastConfigured
-
-                                                  Select Case Me.MultiLegMW1.MW_Columns_Array(lintCounter).ItemString.ToUpper
-
-                                                      ' Quantity, volume and average-price cells are
-                                                      ' blanked with transparent colours and the multicast
-                                                      ' flag.
-                                                      Case DEFAULT_MARKETWATCH_COLUMNS.qty,
-                                                           DEFAULT_MARKETWATCH_COLUMNS.buyqty,
-                                                           DEFAULT_MARKETWATCH_COLUMNS.sellqty,
-                                                           DEFAULT_MARKETWATCH_COLUMNS.volume,
-                                                           DEFAULT_MARKETWATCH_COLUMNS.avgprice,
-                                                           DEFAULT_MARKETWATCH_COLUMNS.aresellqty,
-                                                           DEFAULT_MARKETWATCH_COLUMNS.areqty
-                                                          Me.MultiLegMW1.UpdateCellWithBlankValue(CONST_BLANK, llngRowToUpdate, lintCounter, Color.Transparent, Drawing.Color.Transparent, blnBlue)
-
-                                                      ' Value, total and depth-level quantities are
-                                                      ' blanked with the control's default colours.
-                                                      Case DEFAULT_MARKETWATCH_COLUMNS.tvalue,
-                                                           DEFAULT_MARKETWATCH_COLUMNS.wap,
-                                                           DEFAULT_MARKETWATCH_COLUMNS.totbuyqty,
-                                                           DEFAULT_MARKETWATCH_COLUMNS.totsellqty,
-                                                           DEFAULT_MARKETWATCH_COLUMNS.bqty2,
-                                                           DEFAULT_MARKETWATCH_COLUMNS.sqty2,
-                                                           DEFAULT_MARKETWATCH_COLUMNS.bqty3,
-                                                           DEFAULT_MARKETWATCH_COLUMNS.sqty3,
-                                                           DEFAULT_MARKETWATCH_COLUMNS.bqty4,
-                                                           DEFAULT_MARKETWATCH_COLUMNS.sqty4,
-                                                           DEFAULT_MARKETWATCH_COLUMNS.bqty5,
-                                                           DEFAULT_MARKETWATCH_COLUMNS.sqty5
-                                                          Me.MultiLegMW1.UpdateCellWithBlankValue(CONST_BLANK, llngRowToUpdate, lintCounter)
-
-                                                      Case DEFAULT_MARKETWATCH_COLUMNS.vwap
-
-                                                          Me.MultiLegMW1.UpdateCellWithBlankValue(CONST_BLANK, llngRowToUpdate, lintCounter, Color.Transparent, Drawing.Color.Transparent, blnBlue)
-
-                                                          ' A VWAP cell holding a chart tag has its line
-                                                          ' removed and the tag cleared, so a later pass does
-                                                          ' not remove it again.
-                                                          If CType(Me.MultiLegMW1.Rows_DataList(llngRowToUpdate).MW_Cells_Array(lintCounter), ZALRORO.MarketWatchConstants.CurrentCellData).CTag IsNot Nothing Then
-                                                              Dim lobjVWAPControl As GetVWAPContractChart.ucGetVWAPControl
-                                                              lobjVWAPControl = CType(Me.MultiLegMW1.Rows_DataList(llngRowToUpdate).MW_Cells_Array(lintCounter), ZALRORO.MarketWatchConstants.CurrentCellData).CTag.Window
-                                                              lobjVWAPControl.RemoveVWAPLine()
-                                                              CType(Me.MultiLegMW1.Rows_DataList(llngRowToUpdate).MW_Cells_Array(lintCounter), ZALRORO.MarketWatchConstants.CurrentCellData).CTag = Nothing
-                                                          End If
-                                                  End Select
-
-
-                                              Next
-
-                                          End Sub)
-    End Sub
-
     Public Sub ForceRefresh()
         Me.MultiLegMW1.FillData(True)
     End Sub
@@ -229,7 +159,7 @@ Partial Public Class frmMultiLegMW_1
         ' find it. On multi-leg watches an absent key selects nothing.
         If mMarketWatchHelper.MaxLegs = 1 Then
             If Not (mMarketWatchHelper.MW_Datahash.Contains(sbKey.ToString) = True) Then
-                Dim lScript As IScript = gobjScriptSearch.GetScript(CType(lPartsMultiLeg(0), ExchangeId.ExchangeIDs), CType(lPartsMultiLeg(2), Long), CType(lPartsMultiLeg(1), InstrumentType.InstrumentTypes))
+                Dim lScript As IScript = gobjScriptSearch.GetScript(CInt(lPartsMultiLeg(0)), CLng(lPartsMultiLeg(2)), CInt(lPartsMultiLeg(1)))
                 Dim lScriptColl As New ScriptCollection()
                 lScriptColl.Add(lScript)
                 AddSearchedScrips(Nothing, lScriptColl, True)
@@ -733,7 +663,7 @@ Partial Public Class frmMultiLegMW_1
         End If
     End Sub
 #End Region
-    Public Sub OpenMarketStatistics(ByVal pstrExchangeId As String, ByVal pstrMarketId As String)
+    Public Sub OpenMarketStatistics(Optional ByVal pstrExchangeId As String = Constants.General.EX_ZALVITRO_VALUE, Optional ByVal pstrMarketId As String = Constants.General.MKT_EQUITY_VALUE)
         If mblnMulticastConfigured Then
             MyMessage.Show(MESSAGE_MW_LOADING, glbl_strApplicationName, Text, CustomDialogIcons.Information)
             Exit Sub

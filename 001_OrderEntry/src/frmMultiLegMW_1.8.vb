@@ -497,7 +497,7 @@ Partial Public Class frmMultiLegMW_1
             pstrQuery.Append(MSG_HEADER_INFO)
             pstrQuery.Append(19)
             pstrQuery.Append(COMMA)
-            pstrQuery.Append(GenerateMarketWatchRow(pobjMarketWatchController.MarketWatch))
+            pstrQuery.Append(GetMarketWatchInfo(pobjMarketWatchController.MarketWatch))
             pstrQuery.Append(COMMA)
             pstrQuery.Append(MSG_HEADER_INFO)
             pstrQuery.Append(pobjMarketWatchController.MarketWatchSelectedFields.Count)
@@ -578,7 +578,7 @@ Partial Public Class frmMultiLegMW_1
 
                 For intLegRowIndex As Integer = 0 To intNoOfRows - 1
                     If Not objMWTokensRowWise(intTokenIndex)(intLegRowIndex) Is Nothing Then
-                        pstrQuery.Append(GenerateMarketWatchToken(objMWTokensRowWise(intTokenIndex)(intLegRowIndex)))
+                        pstrQuery.Append(GetMarketWatchTokenInfo(objMWTokensRowWise(intTokenIndex)(intLegRowIndex)))
                         If intLegRowIndex <> intNoOfRows Then
                             pstrQuery.Append(SEMI_COLON)
                         End If
@@ -629,7 +629,7 @@ Partial Public Class frmMultiLegMW_1
 
             For intTokenRowIndex As Integer = 0 To intNoOfRows - 1
                 If Not mobjMultiLegMarketWatchController.MWTokensRowWise(intNoOfMWTokens)(intTokenRowIndex) Is Nothing Then
-                    pstrQuery.Append(GenerateMarketWatchToken(mobjMultiLegMarketWatchController.MWTokensRowWise(intNoOfMWTokens)(intTokenRowIndex)))
+                    pstrQuery.Append(GetMarketWatchTokenInfo(mobjMultiLegMarketWatchController.MWTokensRowWise(intNoOfMWTokens)(intTokenRowIndex)))
                     pstrQuery.Append(SEMI_COLON)
                 End If
 

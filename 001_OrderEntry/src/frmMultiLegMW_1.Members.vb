@@ -216,10 +216,6 @@ Partial Class frmMultiLegMW_1
 
     Friend gdblMaxWatchInstruments As Double
 
-    Friend Shared GenerateMarketWatchRow As Object() = New Object(99) {}
-
-    Friend Shared GenerateMarketWatchToken As Object() = New Object(99) {}
-
     Friend Function GetDataForStocksInstance() As Object
         Return Nothing
     End Function
@@ -339,7 +335,40 @@ Partial Class frmMultiLegMW_1
 
     Friend gobjScriptsCollection As Object
 
-    Friend gobjScriptSearch As Object
+    ''' <summary>The scrip look-ups of the masters, under the name the scrip search reads them.</summary>
+    ''' <summary>
+    ''' The last traded price of a leg's scrip (key "token~exchange id~market id"), as the
+    ''' broadcast keeps it, for the protection percentage of an order from this watch.
+    ''' </summary>
+    Public Function GetArbitragLTP(ByVal pstrLegId As String, ByVal pstrKey As String) As String
+        Dim lstrParts As String() = pstrKey.Split(New String() {Constants.Controls.strTILDA}, StringSplitOptions.None)
+        Return CStr(MarketQuotes.Instance.GetLTPFromHash(CLng(lstrParts(0)), CInt(lstrParts(1)), CInt(lstrParts(2))))
+    End Function
+
+    ''' <summary>
+    ''' The fill of a watch's legs on a pool thread: the watch's rows as the local database holds
+    ''' them (GetDataFromLocalDB), which the load's continuation puts into the grid.
+    ''' </summary>
+    Private Class MktWatchFillData
+        Public frmInstance As frmMultiLegMW_1
+        Public pblnGetLegName As Boolean
+        Public pblnFillQuoteInfo As Boolean
+
+        Public Function FillAllMktWatchLegDataInBackGround() As String
+            Return GetDataFromLocalDB(frmInstance.mobjller)
+        End Function
+    End Class
+
+    ''' <summary>The grid's selection moved to a row: it becomes the current row.</summary>
+    Private Sub ctlMarketWatch_RowMoved(ByVal pintCurRow As Integer, ByVal pintWidth As Integer)
+        ctlMarketWatch.CurRow = pintCurRow
+    End Sub
+
+    Friend ReadOnly Property gobjScriptSearch As Utilities.UtilitiesHelper.UtilityScript
+        Get
+            Return ScripMaster
+        End Get
+    End Property
 
     Friend gobjSocket As Object
 

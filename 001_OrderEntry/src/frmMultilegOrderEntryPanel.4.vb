@@ -104,13 +104,13 @@ Partial Public Class frmMultilegOrderEntryPanel
             ' spreads with market 400, or the plain script for the leg's own market.
             If objMultiLegOrderEntryControl.ScriptDetail Is Nothing Then
                 If MyCurrentUserData.ExchangePrefrence > 50000000 AndAlso MyCurrentUserData.ExchangePrefrence < 70000000 Then
-                    Dim objIScriptSpreads As IScript = mobjUtilityScip.GetScriptSpreads(Integer.Parse(MyCurrentUserData.ClientExchangeDetail.GetExchangeId(Me.cmbExchange.Text)), 200, objMultiLegOrderEntryControl.ScripId, UserConfiguration)
+                    Dim objIScriptSpreads As IScript = mobjUtilityScip.GetScriptSpreads(Integer.Parse(MyCurrentUserData.ClientExchangeDetail.GetExchangeId(Me.cmbExchange.Text)), 200, objMultiLegOrderEntryControl.ScripId, Me.cmbExchange.Text)
                     objMultiLegOrderEntryControl.ScriptDetail = objIScriptSpreads
                 ElseIf MyCurrentUserData.ExchangePrefrence > 70000000 Then
-                    Dim objIScriptSpreads As IScript = mobjUtilityScip.GetScriptSpreads(Integer.Parse(MyCurrentUserData.ClientExchangeDetail.GetExchangeId(Me.cmbExchange.Text)), 400, objMultiLegOrderEntryControl.ScripId, UserConfiguration)
+                    Dim objIScriptSpreads As IScript = mobjUtilityScip.GetScriptSpreads(Integer.Parse(MyCurrentUserData.ClientExchangeDetail.GetExchangeId(Me.cmbExchange.Text)), 400, objMultiLegOrderEntryControl.ScripId, Me.cmbExchange.Text)
                     objMultiLegOrderEntryControl.ScriptDetail = objIScriptSpreads
                 Else
-                    Dim objIScript As IScript = mobjUtilityScip.GetScript(Integer.Parse(MyCurrentUserData.ClientExchangeDetail.GetExchangeId(Me.cmbExchange.Text)), MyCurrentUserData.ClientExchangeDetail.GetMarketId(objMultiLegOrderEntryControl.Market), objMultiLegOrderEntryControl.ScripId, UserConfiguration)
+                    Dim objIScript As IScript = mobjUtilityScip.GetScript(Integer.Parse(MyCurrentUserData.ClientExchangeDetail.GetExchangeId(Me.cmbExchange.Text)), MyCurrentUserData.ClientExchangeDetail.GetMarketId(objMultiLegOrderEntryControl.Market), objMultiLegOrderEntryControl.ScripId, String.Empty)
                     objMultiLegOrderEntryControl.ScriptDetail = objIScript
                 End If
 

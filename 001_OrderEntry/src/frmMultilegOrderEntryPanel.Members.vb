@@ -266,6 +266,25 @@ Partial Class frmMultilegOrderEntryPanel
         Public Shared ValidateSubUserId As Boolean
     End Class
 
+    ''' <summary>The signed-in user's order limits, read from the user settings; empty where none is set.</summary>
+    Friend NotInheritable Class UserConfiguration
+        Public Shared ReadOnly Property MaximumQuantity As String
+            Get
+                Return UserSettings.GetValueFromKey(gobjSQLLiteUserScreenFieldsCon, UserSettings.MaxOrderQuantity, "")
+            End Get
+        End Property
+        Public Shared ReadOnly Property MinimumQuantity As String
+            Get
+                Return UserSettings.GetValueFromKey(gobjSQLLiteUserScreenFieldsCon, UserSettings.MinOrderQuantity, "")
+            End Get
+        End Property
+        Public Shared ReadOnly Property MaximumValue As String
+            Get
+                Return UserSettings.GetValueFromKey(gobjSQLLiteUserScreenFieldsCon, UserSettings.MaxOrderValue, "")
+            End Get
+        End Property
+    End Class
+
     Friend NO_ERROR As String = String.Empty
 
     Friend objModifyInfo As Object

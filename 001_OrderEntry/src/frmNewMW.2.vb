@@ -227,7 +227,7 @@ Partial Public Class frmNewMW
 
                 ' Message shape is OPEN|userId|loginKeyValue|marketWatchId|key. For user 7, key
                 ' value K, watch 3 and key "123^1^2" this gives "OPEN|7|K|3|123^1^2".
-                strBuffer = "OPEN|" & gobjUtilityLoginDetails.UserId & "|" & objUtilityConnParameters.LoginKeyValue & "|" & Me.mlngMarketWatchId & "|" & mainWindow.objMKtWatchVM.AddedScrips.Item(intI).key
+                strBuffer = "OPEN|" & gobjUtilityLoginDetails.UserId & "|" & objUtilityConnParameters.LoginKeyValue & "|" & Me.mlngMarketWatchId & "|" & mainWindow.objMKtWatchVM.AddedScrips.Item(intI).key0
                 modMDI.SendMessagesOverSocket(strBuffer)
 
             Next
@@ -236,7 +236,7 @@ Partial Public Class frmNewMW
         If mainWindow.objMKtWatchVM.RemovedScrips IsNot Nothing Then
             For intI As Integer = 0 To mainWindow.objMKtWatchVM.RemovedScrips.Count - 1 'Loop For removed Scrips
                 'The RemovedScripsKey Method Contains the Token of the Removed Scrips We Have To Send to StopSubscribing..
-                strBuffer = "Remove|" & gobjUtilityLoginDetails.UserId & "|" & objUtilityConnParameters.LoginKeyValue & "|" & Me.mlngMarketWatchId & "|" & mainWindow.objMKtWatchVM.RemovedScrips.Item(intI).key
+                strBuffer = "Remove|" & gobjUtilityLoginDetails.UserId & "|" & objUtilityConnParameters.LoginKeyValue & "|" & Me.mlngMarketWatchId & "|" & mainWindow.objMKtWatchVM.RemovedScrips.Item(intI).key0
                 modMDI.SendMessagesOverSocket(strBuffer)
             Next
         End If

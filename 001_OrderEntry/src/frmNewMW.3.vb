@@ -226,7 +226,7 @@ Partial Public Class frmNewMW
                     ' own application dispatcher is used. The call is marshalled onto that UI
                     ' thread.
                     If System.Windows.Application.Current Is Nothing Then
-                        MarketWatch.mainApplication.Dispatcher.Invoke(New System.Action(AddressOf ObjectIniaitlized))
+                        CommonFrontEnd.View.Touchline.MarketWatch.mainApplication.Dispatcher.Invoke(New System.Action(AddressOf ObjectIniaitlized))
                     Else
                         System.Windows.Application.Current.Dispatcher.Invoke(New System.Action(AddressOf ObjectIniaitlized))
                     End If

@@ -212,6 +212,11 @@ Partial Public Class frmOptionAid
     ''' The register and unregister strings differ only in the command prefix. The fields are user
     ''' id, login key, option name and token, joined by FieldSeparator.
     ''' </summary>
+    ''' <summary>Takes the contract as the one whose quotes the aid shows.</summary>
+    Private Sub RegisterForTokens(ByVal pobjContract As Utilities.ContractBase)
+        mobjContractBase = pobjContract
+    End Sub
+
     Private Sub RegisterForTokens(ByVal IsRegister As Boolean, ByVal strOptionToken As String)
         Dim SendString As String = StringResources.EmptyText()
         If IsRegister Then

@@ -66,7 +66,21 @@ Partial Class frmOrderSlicing
     Friend Event ControlLoaded(ByVal sender As Object, ByVal e As EventArgs)
 
     ''' <summary>The data points of the scrips, by token, exchange and market.</summary>
-    Friend dicDataPoints As New Dictionary(Of String, Object)
+    Friend dicDataPoints As New Dictionary(Of String, dp)
+
+    ''' <summary>A scrip's quote as the slices price from it: last trade, best buy and sell.</summary>
+    Friend Class dp
+        Public Exchange As Short
+        Public Market As Short
+        Public Token As Long
+        Public LastTradedTime As Long
+        Public LastTradedPrice As Decimal
+        Public LastTradedQuantity As Long
+        Public BuyPrice As Decimal
+        Public SellPrice As Decimal
+        Public QuantityBuy As Long
+        Public QuantitySell As Long
+    End Class
 
     Friend WithEvents dtgData As New GUI.cmpTextbox
 
@@ -230,7 +244,13 @@ Partial Class frmOrderSlicing
 
     Friend WithEvents panelTradeCalendarLegend As New GUI.cmpTextbox
 
-    Friend WithEvents pbOrderDetailInfo As New PictureBox
+    ''' <summary>The scrips whose order details the screen holds, by code, exchange and market.</summary>
+    Friend pbOrderDetailInfo As New Dictionary(Of String, ScreenDetailInfo)
+
+    ''' <summary>The order details of one scrip of the screen: the reply that filled them.</summary>
+    Friend Class ScreenDetailInfo
+        Public Property Response As String = String.Empty
+    End Class
 
     Friend Sub PlaceSliceOrders()
     End Sub

@@ -645,7 +645,7 @@ Partial Public Class frmOrderSlicing
 
                     Dim lcshOrderEntry As New OrderEntry.CashOrderEntry(CType(objOrderInfo, OrderEntry.CashOrderInfo))
 
-                    lcshOrderEntry.Mode = OrderEntry.OrderEntry.UserAction.Add
+                    lcshOrderEntry.Mode = OrderEntry.Enums.EnumDetailsMode.ENTRY
                     lcshOrderEntry.BusinessLogic = ApplicationStartup.DetailStoryBal
                     lcshOrderEntry.BuySellIndicator = objOrderInfo.BuySellIndicator
                     ' This shared flag applies to every CashOrderEntry, not just this one.
@@ -663,7 +663,7 @@ Partial Public Class frmOrderSlicing
 
                     Dim lDerOrderEntry As New OrderEntry.DerivativesOrderEntry(CType(objOrderInfo, OrderEntry.DerivativesOrderInfo))
 
-                    lDerOrderEntry.Mode = OrderEntry.OrderEntry.UserAction.Add
+                    lDerOrderEntry.Mode = OrderEntry.CashOrderEntry.MODES.Add
                     lDerOrderEntry.BusinessLogic = ApplicationStartup.DetailStoryBal
                     lDerOrderEntry.BuySellIndicator = objOrderInfo.BuySellIndicator
                     RemoveHandler lDerOrderEntry.OrderSent, AddressOf OnDerOrderEntrySent

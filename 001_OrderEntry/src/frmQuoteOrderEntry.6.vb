@@ -123,7 +123,7 @@ Partial Public Class frmQuoteOrderEntry
         ' The security is checked with objScript while either connection flag is set, and with
         ' objOfflineScript otherwise.
         If gDL1Connected OrElse gDL2Connected Then
-            If Not objScript.ValidateScript(m_SecurityCode, m_MarketType, m_ExpiryMonth, m_ExpiryYear, m_StrikePrice, m_PutOrCall, Me.m_Security, m_OrderTypeString) Then
+            If Not gobjUtilityScript.ValidateScript(m_SecurityCode, m_MarketType, m_ExpiryMonth, m_ExpiryYear, m_StrikePrice, m_PutOrCall, Me.m_Security, m_OrderTypeString) Then
                 p_Msg = C_MSG_INCORRECT_SECURITY
                 Return False
             End If

@@ -258,7 +258,12 @@ Partial Class frmQuoteOrderEntry
 
     Friend WithEvents nudProfitDisplay As New GUI.cmpTextbox
 
-    Friend objOfflineScript As Object
+    ''' <summary>The scrip master read while the order links are down: the local masters.</summary>
+    Friend ReadOnly Property objOfflineScript As Utilities.UtilitiesHelper.UtilityScript
+        Get
+            Return gobjUtilityScript
+        End Get
+    End Property
 
     Friend Sub OnOrderSent(ByVal pstrMessage As String, ByVal pstrBuySellIndicator As String)
     End Sub

@@ -25,4 +25,12 @@ Partial Public Class frmRightsLimits
         End Class
     End Class
 
+    ''' <summary>How the limits screen shows itself: its profile column shown, and its font size.</summary>
+    Friend NotInheritable Class RightsLimitsLook
+        Public Shared UserConfiguration As Boolean = True
+        Public Shared Sub frmVisibleStatus(ByVal pobjForm As Form, ByVal pdecFontSize As Decimal)
+            pobjForm.Font = New Font(pobjForm.Font.FontFamily, CSng(pdecFontSize))
+        End Sub
+    End Class
+
 End Class

@@ -1,6 +1,6 @@
 #Region "Imports"
 
-Imports LM = com.dorriria.fastrade.MagicLibrary
+Imports LM = frmRightsLimits.RightsLimitsLook
 
 #End Region
 

@@ -94,7 +94,7 @@ Public Class frmScripAddNew
         'Fire this event from the code to set focus back at Grid in MarketWathc after validation finished from ScripControl
 
         IsValidationFinished = True
-        MDIParent.SetFocusAtActiveMW()
+        gfrmMDIMain.SetFocusAtActiveMW()
     End Sub
 
 

@@ -22,7 +22,7 @@ Partial Public Class frmUserAlerts
     Private Function GetNextAlertDetailId(ByVal plngAlertId As Long) As String
         Dim lngDetailId As Long = GetLastDetailId() + 1
         Dim sbDetailIdKey As New StringBuilder()
-        sbDetailIdKey.Append(UserAlert.AlertId)
+        sbDetailIdKey.Append(NameOf(UserAlert.AlertId))
         sbDetailIdKey.Append(lngDetailId)
         sbDetailIdKey.Append(DELIMITER_COLON)
         sbDetailIdKey.Append(plngAlertId)

@@ -19,7 +19,7 @@ Partial Module modMDI
 
 #Region "Properties"
 
-    Private Sub AlertHitCollectionChanged(ByVal sender As Object, ByVal e As NotifyCollectionChangedEventArgs)
+    Friend Sub AlertHitCollectionChanged(ByVal sender As Object, ByVal e As NotifyCollectionChangedEventArgs)
         If (e.Action = NotifyCollectionChangedAction.Add) Then
             Try
                 ' Only the first added item is handled. Each hit is expected to be added on its

@@ -10,6 +10,11 @@ Namespace Designing
             End Get
         End Property
 
+        ''' <summary>The colour of the mark box of a leg of the arbitrage market watch (red, green, blue).</summary>
+        Public Const MarkColorRed As Byte = 0
+        Public Const MarkColorGreen As Byte = 0
+        Public Const MarkColorBlue As Byte = 0
+
     End Module
 
 End Namespace

@@ -240,7 +240,10 @@ Partial Class BuySellCashControl
     Friend Sub ForceCloseScriptFormInTabbedFormMode(Optional ByVal p1 As Object = Nothing)
     End Sub
 
-    Friend ForceFullOrder As Object() = New Object(99) {}
+    ''' <summary>Whether the series of an exchange and market takes full orders only; no series is marked so in the client's masters.</summary>
+    Friend Function ForceFullOrder(ByVal pdblExchangeId As Double, ByVal pstrMarket As String, ByVal pstrSeries As String) As Boolean
+        Return False
+    End Function
 
     Friend g_dtInternalCPCodes As Object
 

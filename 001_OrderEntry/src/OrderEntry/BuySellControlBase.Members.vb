@@ -15,7 +15,11 @@ Partial Class BuySellControlBase
 
     Friend Const NSE_PRICE As String = "NSE_PRICE"
 
-    Friend ORDERENTRYMODES As Object
+    ''' <summary>The order entry modes beyond new (1), edit (2) and copy (3): quantities entered in lots.</summary>
+    Friend Enum ORDERENTRYMODES
+        LIMITMODE_WITH_QUANTITY_IN_LOTS = 4
+        LIMITMODE_WITH_QUANTITY_IN_LOTS_AND_REMAINING_QUANTITY = 5
+    End Enum
 
     Friend Const VSATMKT_COMMTRGPRICE_FORMAT0 As String = "VSATMKT_COMMTRGPRICE_FORMAT0"
 

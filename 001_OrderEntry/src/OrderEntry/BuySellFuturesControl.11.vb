@@ -62,7 +62,7 @@ Partial Public Class BuySellFuturesControl
                 Me.m_objBL.EMS.GetExchangeId(Me.ExchangeComboBox.Text) <> EX_DGCX_VALUE AndAlso
                 Me.m_objBL.EMS.GetExchangeId(Me.ExchangeComboBox.Text) <> EX_NSE_VALUE AndAlso
                 Me.m_objBL.EMS.GetExchangeId(Me.ExchangeComboBox.Text) <> EX_ZALVITRO_VALUE AndAlso
-                Me.m_objBL.EMS.GetExchangeId(Me.ExchangeComboBox.Text) <> Common.GlobalData.ExchangeMaster.GetExchangeId(EX_USE) OrElse
+                Me.m_objBL.EMS.GetExchangeId(Me.ExchangeComboBox.Text) <> Me.m_objBL.EMS.GetExchangeId(EX_USE) OrElse
                 (m_objBL.EMS.GetMarketId(Me.m_objDerivativeOrderEntry.Market) <> MKT_CURRENCY_VALUE AndAlso
                 m_objBL.EMS.GetMarketId(Me.m_objDerivativeOrderEntry.Market) <> MKT_COMMODITIES_VALUE)) OrElse
                 Me.m_objBL.EMS.GetExchangeId(Me.ExchangeComboBox.Text) = EX_MCX_VALUE AndAlso
@@ -258,7 +258,7 @@ Partial Public Class BuySellFuturesControl
                 Me.m_objBL.EMS.GetExchangeId(Me.ExchangeComboBox.Text) <> EX_DGCX_VALUE AndAlso
                 Me.m_objBL.EMS.GetExchangeId(Me.ExchangeComboBox.Text) <> EX_NSE_VALUE AndAlso
                 Me.m_objBL.EMS.GetExchangeId(Me.ExchangeComboBox.Text) <> EX_ZALVITRO_VALUE AndAlso
-                Me.m_objBL.EMS.GetExchangeId(Me.ExchangeComboBox.Text) <> Common.GlobalData.ExchangeMaster.GetExchangeId(EX_USE) OrElse
+                Me.m_objBL.EMS.GetExchangeId(Me.ExchangeComboBox.Text) <> Me.m_objBL.EMS.GetExchangeId(EX_USE) OrElse
                 (m_objBL.EMS.GetMarketId(Me.m_objDerivativeOrderEntry.Market) <> MKT_CURRENCY_VALUE AndAlso
                 m_objBL.EMS.GetMarketId(Me.m_objDerivativeOrderEntry.Market) <> MKT_COMMODITIES_VALUE)) OrElse
                 Me.m_objBL.EMS.GetExchangeId(Me.ExchangeComboBox.Text) = EX_MCX_VALUE AndAlso

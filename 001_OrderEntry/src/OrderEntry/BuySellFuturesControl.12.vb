@@ -263,7 +263,7 @@ Partial Public Class BuySellFuturesControl
                 'Bug Id 9292
                 If Not (CType(txtPrice, TextBox).Text.Trim.Length <> 0 AndAlso (CType(txtPrice, TextBox).Text.Trim <> UIConstants.GetRate)) OrElse (CType(txtPrice, TextBox).Text.Trim.Length > 0 OrElse CType(txtPrice, TextBox).Text.Trim <> UIConstants.GetZeroValue AndAlso Math.Abs(CDbl(CType(txtPrice, TextBox).Text.Trim)) = 0) Then
                     If (Not (objExchanges.ContractInfo) Is Nothing AndAlso (objExchanges.ContractInfo.NegativeFlag = UIConstants.GetN())) Then
-                        CType(chkbxAtMarket, TextBox).Text = UIConstants.GetQuantity
+                        chkbxAtMarket.Text = UIConstants.GetQuantity
                         chkbxAtMarket.Enabled = False
                     End If
                 End If

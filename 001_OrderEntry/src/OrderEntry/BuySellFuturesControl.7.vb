@@ -179,7 +179,7 @@ Partial Public Class BuySellFuturesControl
                     ' This appends to the current title, so each such save lengthens it. For
                     ' example, title "T" with product type "P" becomes "T P" followed by
                     ' ROLLOVER_SUFFIX.
-                    Me.Parent.Parent.Text = Me.Parent.Parent.Text & Utilities.Utility.SPACESTRING & strProductType & ROLLOVER_SUFFIX
+                    Me.Parent.Parent.Text = Me.Parent.Parent.Text & Constants.General.EMPTY_SPACE & strProductType & ROLLOVER_SUFFIX
                 Else
                     If REMEMBER_LAST_ORDERTYPE Then
                         Me.Parent.Parent.Text = Me.Parent.Parent.Text & REMEMBER_LAST_ORDERTYPE_TEXT

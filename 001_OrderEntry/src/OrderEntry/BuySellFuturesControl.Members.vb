@@ -15,6 +15,11 @@ Partial Class BuySellFuturesControl
     Friend Sub AssignValue(Optional ByVal p1 As Object = Nothing)
     End Sub
 
+    Friend Delegate Sub ControlHandlerDelegate(ByVal sender As Object, ByVal e As EventArgs)
+
+    Private Sub HandleControlEvent(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
     Friend Sub AttachControlHandlers(Optional ByVal p1 As Object = Nothing)
     End Sub
 
@@ -190,9 +195,11 @@ Partial Class BuySellFuturesControl
         End Get
     End Property
 
-    Friend ComboExpiry_SelectedIndexChanged As Object() = New Object(99) {}
+    Friend Sub ComboExpiry_SelectedIndexChanged(ByVal pstrExchange As String, ByVal pstrExpiry As String)
+    End Sub
 
-    Friend ComboInstrumentName_SelectedIndexChanged As Object() = New Object(99) {}
+    Friend Sub ComboInstrumentName_SelectedIndexChanged(ByVal pstrExchange As String, ByVal pstrMarket As String)
+    End Sub
 
     Friend Sub ComboSettlements_SelectedIndexChanged(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
     End Sub
@@ -271,7 +278,8 @@ Partial Class BuySellFuturesControl
 
     Friend WithEvents ExchangeComboBox As New GUI.cmpTextbox
 
-    Friend ExpirySrike_Click As Object() = New Object(99) {}
+    Friend Sub ExpirySrike_Click(ByVal pstrExchange As String, ByVal pstrExchangeName As String)
+    End Sub
 
     Friend Sub FillRETCombo(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
     End Sub
@@ -414,7 +422,8 @@ Partial Class BuySellFuturesControl
 
     Friend GUIMain As Object
 
-    Friend HandleDerivativesOptionChain As Object() = New Object(99) {}
+    Friend Sub HandleDerivativesOptionChain(ByVal pobjMode As Object)
+    End Sub
 
     Friend HashMap As Hashtable = New Hashtable
 

@@ -43,7 +43,7 @@ Partial Public Class BuySellFuturesControl
         Get
             ' Rebuilt on every read, from the exchange combo's text and the order entry's market,
             ' so it follows the current selection.
-            m_key = BusinessLogic.CurrentToken & Constants.General.keySeperator & BusinessLogic.GetExchangeId(cmbExchange.Text) & Constants.General.keySeperator & BusinessLogic.GetMarketId(objDerivOrdEntry.Market)
+            m_key = objDerivOrdEntry.Token & Constants.General.keySeperator & BusinessLogic.GetExchangeId(cmbExchange.Text) & Constants.General.keySeperator & BusinessLogic.GetMarketId(objDerivOrdEntry.Market)
             Return m_key
         End Get
     End Property
@@ -305,14 +305,14 @@ Partial Public Class BuySellFuturesControl
                 txtQty.Text = Constants.General.QUANTITY_BLANK
             ElseIf (objDerivOrdEntry.OrderPrefSettings(17) = Constants.General.PickfromMktWatch) Then
                 If (objDerivOrdEntry.BuySellIndicator = Constants.General.BUY) Then
-                    If BusinessLogic.GetAskQtyFromHash(objDerivOrdEntry.Token, objDerivOrdEntry.ExchangeID, objDerivOrdEntry.MarketID) > 0 Then
-                        txtQty.Text = BusinessLogic.GetAskQtyFromHash(objDerivOrdEntry.Token, objDerivOrdEntry.ExchangeID, objDerivOrdEntry.MarketID)
+                    If MarketQuotes.Instance.GetAskQtyFromHash(objDerivOrdEntry.Token, objDerivOrdEntry.ExchangeID, objDerivOrdEntry.MarketID) > 0 Then
+                        txtQty.Text = MarketQuotes.Instance.GetAskQtyFromHash(objDerivOrdEntry.Token, objDerivOrdEntry.ExchangeID, objDerivOrdEntry.MarketID)
                     Else
                         txtQty.Text = 1
                     End If
                 Else
-                    If BusinessLogic.GetBidQtyFromHash(objDerivOrdEntry.Token, objDerivOrdEntry.ExchangeID, objDerivOrdEntry.MarketID) > 0 Then
-                        txtQty.Text = BusinessLogic.GetBidQtyFromHash(objDerivOrdEntry.Token, objDerivOrdEntry.ExchangeID, objDerivOrdEntry.MarketID)
+                    If MarketQuotes.Instance.GetBidQtyFromHash(objDerivOrdEntry.Token, objDerivOrdEntry.ExchangeID, objDerivOrdEntry.MarketID) > 0 Then
+                        txtQty.Text = MarketQuotes.Instance.GetBidQtyFromHash(objDerivOrdEntry.Token, objDerivOrdEntry.ExchangeID, objDerivOrdEntry.MarketID)
                     Else
                         txtQty.Text = 1
                     End If

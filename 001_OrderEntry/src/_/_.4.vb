@@ -295,8 +295,8 @@ Partial Module 퀭
             If 쿾큑 Is Nothing Then
                 쿾큑 = New UserAlertsController
                 쿾퀩 = New ObjectModel.ObservableCollection(Of UserAlertHitNotification)
-                ' Each change to the hit-notification collection is routed to 큕.
-                AddHandler 쿾퀩.CollectionChanged, AddressOf 큕
+                ' Each change to the hit-notification collection is routed to AlertHitCollectionChanged.
+                AddHandler 쿾퀩.CollectionChanged, AddressOf AlertHitCollectionChanged
             End If
 
         Catch ex As Exception

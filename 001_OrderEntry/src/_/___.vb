@@ -212,7 +212,7 @@ Partial Module 퀭
     ''' keep new values and the rest keep the reset ones; the error goes only to the console.
     ''' </summary>
     Public Sub 퀂()
-        Dim ReadMaster As New 퀭.es
+        Dim ReadMaster As New ConnPorts
         Try
             퀿큶 = a.fn.퀈()
             퀿큠 = a.fn.퀈()
@@ -220,13 +220,13 @@ Partial Module 퀭
             퀿퀎 = a.fn.퀈()
             퀿퀹 = a.fn.퀈()
             퀿퀌 = False
-            ReadMaster.큓(쿾퀥)
-            퀿큶 = ReadMaster.큕()
-            퀿큠 = ReadMaster.퀈()
-            퀿퀆 = ReadMaster.퀘()
-            퀿퀎 = ReadMaster.퀀()
-            퀿퀹 = ReadMaster.퀫()
-            퀿퀌 = ReadMaster.큓()
+            ReadMaster.ReadPorts(쿾퀥)
+            퀿큶 = ReadMaster.ConnectionMode
+            퀿큠 = ReadMaster.BroadcastReceiveIP
+            퀿퀆 = ReadMaster.BroadcastServerIP
+            퀿퀎 = ReadMaster.InteractiveIP
+            퀿퀹 = ReadMaster.BroadcastMode
+            퀿퀌 = ReadMaster.BroadCastOverHTTP
         Catch ex As Exception
             Console.WriteLine(ex.Message)
         Finally

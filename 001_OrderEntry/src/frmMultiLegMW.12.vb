@@ -547,9 +547,9 @@ Partial Public Class frmMultiLegMW
                                     'If exchange is ZALVITRO and segment is equity then the ZALVITRO token is checked first.
                                     'This takes care of symbols with similar name from same exchange and segment. Priority should be given to ZALVITRO Token
                                     If intExchangeId = Constants.General.EX_ZALVITRO_VALUE AndAlso intMarketId = Constants.General.MKT_EQUITY_VALUE AndAlso strTokens(3).Trim.Length = 0 Then
-                                        objSecurity = ScripMaster.ScriptDetails.GetSecurityWithZalvitroScripCode(strTokens(2))
+                                        objSecurity = ScripMaster.GetSecurityWithZalvitroScripCode(strTokens(2))
                                     Else
-                                        objSecurity = ScripMaster.ScriptDetails.GetScript(intExchangeId, intMarketId, strTokens(2), strTokens(4), ExpiryDateL.ToString(), strStrikePrice, strTokens(7), strTokens(3))
+                                        objSecurity = ScripMaster.GetScript(intExchangeId, intMarketId, strTokens(2), strTokens(4), ExpiryDateL.ToString(), strStrikePrice, strTokens(7), strTokens(3))
                                     End If
 
                                 End If
@@ -569,9 +569,9 @@ Partial Public Class frmMultiLegMW
                                 ' A non-numeric token throws here, which ends reading of the whole
                                 ' file, not just this line.
                                 T = CLng(strTokens(2))
-                                objSecurity = ScripMaster.ScriptDetails.GetScriptByToken(intExchangeId, T, intMarketId, False)
+                                objSecurity = ScripMaster.GetScriptByToken(intExchangeId, T, intMarketId, False)
                             ElseIf strTokens.Length = 1 Then
-                                objSecurity = ScripMaster.ScriptDetails.GetSecurityWithZalvitroScripCode(strTokens(0))
+                                objSecurity = ScripMaster.GetSecurityWithZalvitroScripCode(strTokens(0))
                             End If
                             If Not objSecurity Is Nothing Then
                                 objTempPortfolioScrips.Add(objSecurity)

@@ -288,7 +288,7 @@ Partial Public Class frmMultiLegMW
             Dim objScript As Utilities.ContractBase
             If mintColumnCount > 1 Then
                 Dim keys() As String = strSelectedCellKey.Split("~"c)
-                Dim strSortMemberPath As String = [Global].MultiLegMW.mainWindow.objMKtWatchVM.dataGrid.CurrentCell.Column.SortMemberPath.ToString
+                Dim strSortMemberPath As String = Me.mainWindow.objMKtWatchVM.dataGrid.CurrentCell.Column.SortMemberPath.ToString
                 ' With several leg columns the key holds one part per leg, split on "~". The last
                 ' character of the column's SortMemberPath picks the part, so "Leg1" selects
                 ' keys(1). Only one digit is read, so at most ten parts can be reached, and a

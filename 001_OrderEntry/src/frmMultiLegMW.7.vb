@@ -350,7 +350,7 @@ Partial Public Class frmMultiLegMW
         ' goes to the key maps first.
         If clse IsNot Nothing AndAlso clse.Modifiers = Keys.Control AndAlso clse.KeyCode = Keys.W Then
         Else
-            Global.KeyMaps.KeyMaps.frmKeyMaps.CallKeyMappedFunction(clse)
+            gfrmMDIMain.CallKeyMappedFunction(clse)
         End If
 
         ' Delete with a child control focused is left to that control. Rows are deleted only when

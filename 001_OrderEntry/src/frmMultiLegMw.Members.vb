@@ -65,9 +65,28 @@ Partial Class frmMultiLegMW
 
     Friend Const BEST_OFFER_STRING As String = "BEST_OFFER_STRING"
 
-    Friend bindLinkedBcAssinments As Object() = New Object(99) {}
+    ''' <summary>The legs whose broadcasts fill the columns of a linked (multi-leg) watch, from its reply: column count and leg ids.</summary>
+    Friend Sub bindLinkedBcAssinments(ByVal pstrRecords As String, ByVal pintColumns As Integer, ByVal pstrLegs As String())
+        mstrLinkedLegs = pstrLegs
+    End Sub
+    Private mstrLinkedLegs As String()
 
     Friend blnMultiLegSearchPreviousKeyPressed As Boolean
+
+    ''' <summary>What the watch's rows are: market depth rows (a touchline watch has none) and legs of a multi-leg watch.</summary>
+    Private ReadOnly Property Util As frmMultiLegMW
+        Get
+            Return Me
+        End Get
+    End Property
+    Friend Function IsDepthEnabled() As Boolean
+        Return False
+    End Function
+    Friend ReadOnly Property IsMultiLegEnabled As Boolean
+        Get
+            Return NoOfLegs > 1
+        End Get
+    End Property
 
     Friend blnSendSetColumns As Boolean
 
@@ -131,9 +150,14 @@ Partial Class frmMultiLegMW
         Return New KeyEventArgs(lenmKeys)
     End Function
 
-    Friend createFormatedRecord As Object() = New Object(99) {}
+    ''' <summary>The watch's records as the grid reads them: the server's reply keeps that layout, single- and multi-leg.</summary>
+    Friend Function createFormatedRecord(ByVal pobjRecords As RecordSplitter.RecordHelper) As String
+        Return pobjRecords.GetActualData()
+    End Function
 
-    Friend createFormatedRecordWithLinked As Object() = New Object(99) {}
+    Friend Function createFormatedRecordWithLinked(ByVal pobjRecords As RecordSplitter.RecordHelper) As String
+        Return pobjRecords.GetActualData()
+    End Function
 
     Friend Sub createGVSearchTable(Optional ByVal p1 As Object = Nothing)
     End Sub
@@ -177,12 +201,33 @@ Partial Class frmMultiLegMW
     Friend Sub dataGridViewin_CellMouseDoubleClick(ByVal sender As Object, ByVal e As EventArgs)
     End Sub
 
-    Friend dataGridViewin_ColumnMoved As Object
+    ''' <summary>A column of the grid moved: the watch's layout changed and is offered for saving.</summary>
+    Friend Sub dataGridViewin_ColumnMoved(ByVal sender As Object, ByVal e As System.Windows.Controls.DataGridColumnEventArgs)
+        CommonFrontEnd.ViewModel.Touchline.MarketWatchVM.hasMarketWatchChanged = True
+    End Sub
 
     Friend Sub dataGridViewin_ColumnWidthChanged(ByVal sender As Object, ByVal e As EventArgs)
     End Sub
 
-    Friend dataGridViewin_KeyDown As Object
+    ''' <summary>On the grid's thread after the server took a new row: the grid shows its rows again and the watch counts as changed.</summary>
+    Private Sub MainWindow_AddScriptToCustomCollectionForMultilegMW()
+        mainWindow.objMKtWatchVM.dataGrid.Items.Refresh()
+        CommonFrontEnd.ViewModel.Touchline.MarketWatchVM.hasMarketWatchChanged = True
+    End Sub
+
+    ''' <summary>The watch's notice line above the grid, cleared when rows arrive (made when first used, on the grid's thread).</summary>
+    Friend ReadOnly Property Label4 As System.Windows.Controls.Label
+        Get
+            If mobjLabel4 Is Nothing Then mobjLabel4 = New System.Windows.Controls.Label
+            Return CType(mobjLabel4, System.Windows.Controls.Label)
+        End Get
+    End Property
+    Private mobjLabel4 As Object
+
+    ''' <summary>A key pressed in the grid goes to the window's shortcuts.</summary>
+    Friend Sub dataGridViewin_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Input.KeyEventArgs)
+        HandleKeyboardShortcuts(ConvKeyEventArgs(e))
+    End Sub
 
     Friend Sub dataGridViewin_LayoutUpdated(ByVal sender As Object, ByVal e As EventArgs)
     End Sub
@@ -750,7 +795,14 @@ Partial Class frmMultiLegMW
 
     Friend Const NEW_MW_NAME As String = "NEW_MW_NAME"
 
-    Friend Sub objCollectionAfterDeleteRow(ByVal sender As Object, ByVal e As EventArgs)
+    ''' <summary>On the grid's thread after the server deleted the chosen rows: they leave the grid's collection.</summary>
+    Friend Sub objCollectionAfterDeleteRow()
+        With mainWindow.objMKtWatchVM
+            For Each lobjRow As CommonFrontEnd.Model.MarketWatchModel In .dataGrid.SelectedItems.Cast(Of Object).OfType(Of CommonFrontEnd.Model.MarketWatchModel).ToList
+                .ObjTouchlineDataCollection.Remove(lobjRow)
+            Next
+        End With
+        CommonFrontEnd.ViewModel.Touchline.MarketWatchVM.hasMarketWatchChanged = True
     End Sub
 
     Friend ObjectSecurityMaster As Object

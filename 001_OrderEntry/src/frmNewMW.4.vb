@@ -122,7 +122,7 @@ Partial Public Class frmNewMW
                 ' The key is Token^ExchangeId^MarketId, for example token 500 on exchange 1,
                 ' market 4 gives "500^1^4". The length check below holds only while the token
                 ' itself contains no "^".
-                Dim strKey As String = row.Token & "^" & gobjUtilityEMS.GetExchangeId(row.Exchange) & "^" & gobjUtilityEMS.GetMarketId(row.Market)
+                Dim strKey As String = row.Token & "^" & gobjUtilityEMS.GetExchangeId(row.Exchange0) & "^" & gobjUtilityEMS.GetMarketId(row.Market0)
 
                 If Not String.IsNullOrEmpty(row.ToString) Then
                     Dim arrCurrentSelectedKeys() As String = strKey.ToString.Split("^")
@@ -132,9 +132,9 @@ Partial Public Class frmNewMW
                     If arrCurrentSelectedKeys.Length = 3 Then
 
                         If gblnZALROROSelf = True OrElse gblnZALROROSelf = True Then
-                            objIScript = gobjUtilitySQLScript.GetScript(CInt(gobjUtilityEMS.GetExchangeId(row.Exchange).ToString), CLng(row.Token), CInt(gobjUtilityEMS.GetMarketId(row.Market)))
+                            objIScript = gobjUtilitySQLScript.GetScript(CInt(gobjUtilityEMS.GetExchangeId(row.Exchange0).ToString), CLng(row.Token), CInt(gobjUtilityEMS.GetMarketId(row.Market0)))
                         Else
-                            objIScript = gobjUtilityScript.GetScript(CInt(gobjUtilityEMS.GetExchangeId(row.Exchange).ToString), CLng(row.Token), CInt(gobjUtilityEMS.GetMarketId(row.Market)))
+                            objIScript = gobjUtilityScript.GetScript(CInt(gobjUtilityEMS.GetExchangeId(row.Exchange0).ToString), CLng(row.Token), CInt(gobjUtilityEMS.GetMarketId(row.Market0)))
 
                         End If
                     End If
@@ -519,8 +519,8 @@ Partial Public Class frmNewMW
                             writer.WriteStartElement("MarketWatchToken")
 
                             writer.WriteElementString("MWTMWID", mstrID)
-                            writer.WriteElementString("MWTSegmentId", gobjUtilityEMS.GetMarketId(row.Market).ToString)
-                            writer.WriteElementString("MWTEXID", gobjUtilityEMS.GetExchangeId(row.Exchange).ToString)
+                            writer.WriteElementString("MWTSegmentId", gobjUtilityEMS.GetMarketId(row.Market0).ToString)
+                            writer.WriteElementString("MWTEXID", gobjUtilityEMS.GetExchangeId(row.Exchange0).ToString)
                             writer.WriteElementString("MWTToken", row.Token)
                             writer.WriteElementString("SCSymbol", "")
                             writer.WriteElementString("SCSeries", "")

@@ -15,7 +15,7 @@ Public Class frmScripAddNew
     Public Event AddRow(ByVal pstrMessage As String)
     Public Event InvalidSelection(ByVal pStrError As String)
     Public Event GetInfoOnRowAdd(ByRef pstrReturnInfo As String)
-    Private mobjActiveMW As frmMultiLegMW
+    Private mobjActiveMW As Object ' the active market watch: a frmMultiLegMW or a frmNewMW
     Public mintNumberOfLegs As Integer
     Private ptMousePosition As Point
     Private IsValidationFinished As Boolean = False
@@ -63,11 +63,11 @@ Public Class frmScripAddNew
     Private Sub loadResourses()
     End Sub
 
-    Public Property setActiveMW() As frmMultiLegMW
+    Public Property setActiveMW() As Object
         Get
             Return mobjActiveMW
         End Get
-        Set(ByVal value As frmMultiLegMW)
+        Set(ByVal value As Object)
             mobjActiveMW = value
         End Set
     End Property

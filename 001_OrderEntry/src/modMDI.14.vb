@@ -222,7 +222,7 @@ Partial Module modMDI
                                    ByVal pobjExchList As ArrayList,
                                    ByVal pobjMktList As ArrayList,
                                    ByVal pobjLegNames As ArrayList,
-                                   ByVal plngMWID As Long, ByRef pfrmMW As frmMultiLegMW, ByVal pstrMkt As String, Optional ByVal pblnFromActivated As Boolean = True)
+                                   ByVal plngMWID As Long, ByRef pfrmMW As Object, ByVal pstrMkt As String, Optional ByVal pblnFromActivated As Boolean = True)
         Try
             ' When pblnFromActivated is False, nothing happens at all. There is no same-leg early
             ' exit here, so every call re-lays out the bar.

@@ -285,7 +285,8 @@ Partial Module modMDI
     Public gstrFNOOptionType As String
     Public gintCurrentSegment As Integer
     Public gfrmActiveMarketWatch As frmMultiLegMW_1
-    Public gfrmActiveMW As frmMultiLegMW
+    ''' <summary>The active market watch window: a frmMultiLegMW or a frmNewMW.</summary>
+    Public gfrmActiveMW As Object
     Public gblnVSATUser As Boolean
     Public gobjGetDataForStocks As DataForStocks.GetDataForStocks
     Public gstrHttpScriptFileLocation As String

@@ -1,0 +1,61 @@
+// Stands in for WPF's PresentationFramework under Mono, which has no WPF: only the types that the
+// program's classes name in their fields, base classes and handlers, so that those classes load.
+// WPF does not run here: making any of its elements or an application fails (see PresentationCore).
+using System.Globalization;
+using System.Reflection;
+
+[assembly: AssemblyVersion("4.0.0.0")]
+
+namespace System.Windows
+{
+    public class FrameworkElement : UIElement
+    {
+        public event RoutedEventHandler Loaded;
+    }
+    public class Window : System.Windows.Controls.ContentControl { }
+
+    public class Application : System.Windows.Threading.DispatcherObject
+    {
+        public Application() => throw Wpf.NotHere();
+    }
+
+    public enum MessageBoxButton { OK = 0, OKCancel = 1, YesNoCancel = 3, YesNo = 4 }
+}
+
+namespace System.Windows.Data
+{
+    public interface IValueConverter
+    {
+        object Convert(object value, Type targetType, object parameter, CultureInfo culture);
+        object ConvertBack(object value, Type targetType, object parameter, CultureInfo culture);
+    }
+}
+
+namespace System.Windows.Shapes
+{
+    public abstract class Shape : FrameworkElement { }
+    public sealed class Ellipse : Shape { }
+}
+
+namespace System.Windows.Controls
+{
+    public class Control : FrameworkElement { }
+    public class ContentControl : Control { }
+    public class UserControl : ContentControl { }
+    public class Label : ContentControl { }
+    public class Button : ContentControl { }
+    public class ItemsControl : Control { }
+    public class ComboBox : ItemsControl { }
+    public class ListBox : ItemsControl { }
+    public class MenuItem : ItemsControl { }
+    public class ContextMenu : ItemsControl { }
+    public class DataGrid : ItemsControl { }
+    public class TextBox : Control { }
+    public class DatePicker : Control { }
+    public class Panel : FrameworkElement { }
+    public class Grid : Panel { }
+    public class Decorator : FrameworkElement { }
+    public class Border : Decorator { }
+    public class TextBlock : FrameworkElement { }
+    public class Image : FrameworkElement { }
+}

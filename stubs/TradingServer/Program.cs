@@ -46,6 +46,8 @@ namespace TradingServer
         /// names, so these two replies carry that placeholder as their success status.
         /// </summary>
         const string LoginOk = "ZeroValue";
+        /// <summary>The login's message field when there is no message: the client's StringTable.EmptyText, likewise its placeholder.</summary>
+        const string NoMessage = "EmptyText";
         const string Ok = General.SUCCESS_FLAG, Failed = "1";
 
         /// <summary>Exchange id, name and its markets with their segments ("market^segment^segment").</summary>
@@ -178,6 +180,7 @@ namespace TradingServer
             // at 16, 23 and 24, alerts, order limit / market watches and trade limit.
             var status = new string[25];
             status[0] = LoginOk;
+            status[1] = NoMessage;
             status[4] = status[6] = r.Host;
             status[5] = status[7] = r.Port.ToString();
             status[16] = "N";

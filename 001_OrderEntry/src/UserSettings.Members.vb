@@ -6,33 +6,46 @@ Partial Public Class UserSettings
     ''' <summary>The server database that the user's screen columns are copied from (as modMDI copies them).</summary>
     Public Shared DatabaseUserScreenColumns As String = "UserScreenFields_Express"
 
-    Friend Shared DefaultOrderSettingValue As Object
+    ''' <summary>The value of an order setting that is not set: the order screens read "NA" as no limit.</summary>
+    Friend Const DefaultOrderSettingValue As String = "NA"
 
-    Friend Shared EndSymbolOfValue As Object
+    Friend Const EndSymbolOfValue As String = ")"
 
-    Friend Shared FixedData As Object
+    ''' <summary>The user settings table and its columns, as the SQL Server store (UserSettingsSQL) names them, and the order settings table.</summary>
+    Friend Shared ReadOnly FixedData As New FixedDataTables
+    Friend NotInheritable Class FixedDataTables
+        Public ReadOnly UserSettings As New FixedDataUserSettings
+    End Class
+    Friend NotInheritable Class FixedDataUserSettings
+        Public ReadOnly UserSettingTable As String = "USERSETTINGS"
+        Public ReadOnly UserSettingColumnName_Key As String = "KEY"
+        Public ReadOnly UserSettingColumnName_Value As String = "VALUE"
+        Public ReadOnly KeytoOrdsettingTransactionCode As String = "KEYTOORDSETTINGTRANSACTIONCODE"
+    End Class
 
-    Friend Shared hmOrderSettings As Object
+    ''' <summary>The order settings in memory, by their key.</summary>
+    Friend Shared hmOrderSettings As New Hashtable
 
-    Friend Shared OrderSettingsStartIndex As Object
+    ' The words of the statements the store builds: SELECT col FROM table WHERE col = 'key', UPDATE table SET col = 'value' WHERE col = 'key', INSERT INTO table (cols) VALUES (values).
+    Friend Const OrderSettingsStartIndex As String = " WHERE "
 
-    Friend Shared SQLInsertIntoOrderSettings As Object
+    Friend Shared ReadOnly SQLInsertIntoOrderSettings As String = "INSERT INTO " & FixedData.UserSettings.KeytoOrdsettingTransactionCode & " ("
 
-    Friend Shared SQLSelectForValuebasedOnKey As Object
+    Friend Const SQLSelectForValuebasedOnKey As String = "SELECT * FROM "
 
-    Friend Shared SQLSelectForValueExistence As Object
+    Friend Const SQLSelectForValueExistence As String = "SELECT "
 
-    Friend Shared SQLSetClause As Object
+    Friend Const SQLSetClause As String = " SET "
 
-    Friend Shared SQLUpdateClause As Object
+    Friend Const SQLUpdateClause As String = "UPDATE "
 
-    Friend Shared StartSymbolOfValue As Object
+    Friend Const StartSymbolOfValue As String = ") VALUES ("
 
-    Friend Shared WhereClauseForUpdate As Object
+    Friend Const WhereClauseForUpdate As String = "' WHERE "
 
-    Friend Shared WhereClauseMustConditionAndClause As Object
+    Friend Const WhereClauseMustConditionAndClause As String = " FROM "
 
-    Friend Shared WhereClauseMustConditionEqualsToValue As Object
+    Friend Const WhereClauseMustConditionEqualsToValue As String = " = '"
 
     Friend Shared WhereClauseNotEqualToHashTable As Object
 

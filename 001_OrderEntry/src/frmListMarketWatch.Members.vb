@@ -45,11 +45,53 @@ Partial Class frmListMarketWatch
     ''' <summary>The open market watch windows.</summary>
     Friend Shared goMarketWatchCol As New ArrayList
 
-    Friend Shared goUserBean As Object
+    ''' <summary>The session's login details.</summary>
+    Friend Shared ReadOnly Property goUserBean As Utilities.UtilitiesHelper.UtilityLoginDetails
+        Get
+            Return Utilities.UtilitiesHelper.UtilityLoginDetails.GETInstance
+        End Get
+    End Property
 
-    Friend goUserConfig As Object
+    ''' <summary>The user's market watches and their limits, as the login gave them.</summary>
+    Friend ReadOnly goUserConfig As New MarketWatchConfiguration
 
-    Friend goUtilityEMS As Object
+    ''' <summary>The session's exchanges, markets and segments.</summary>
+    Friend ReadOnly Property goUtilityEMS As Utilities.UtilitiesHelper.UtilityEMS
+        Get
+            Return Utilities.UtilitiesHelper.UtilityEMS.GetInstance
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' The market watches of the login (Globals.gcolMarketWatch), how many the user has made and
+    ''' how many the login allows (Globals.gintMaxMarketWatch).
+    ''' </summary>
+    Friend NotInheritable Class MarketWatchConfiguration
+        Public ReadOnly Property MarketWatch As ZALRORO.LocalMarketWatch.MarketWatchCollection
+            Get
+                If 큕.Globals.gcolMarketWatch Is Nothing Then 큕.Globals.gcolMarketWatch = New ZALRORO.LocalMarketWatch.MarketWatchCollection()
+                Return 큕.Globals.gcolMarketWatch
+            End Get
+        End Property
+        Public Property UserDefinedMW As Integer
+            Get
+                Return 큕.Globals.gintMarketWatchCount
+            End Get
+            Set(ByVal value As Integer)
+                큕.Globals.gintMarketWatchCount = value
+            End Set
+        End Property
+        Public ReadOnly Property MaxAllowedMMW As Integer
+            Get
+                Return 큕.Globals.gintMaxMarketWatch
+            End Get
+        End Property
+        Public ReadOnly Property MaxAllowedWindows As Integer
+            Get
+                Return 큕.Globals.gintMaxMarketWatch
+            End Get
+        End Property
+    End Class
 
     Friend NotInheritable Class IndicesConstants
         Public Const ACTIVE_BY_VALUE As String = "ACTIVE_BY_VALUE"

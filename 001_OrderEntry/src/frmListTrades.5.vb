@@ -7,7 +7,7 @@ Partial Public Class frmListTrades
     Implements IBaseForm
 
 #Region "Private Variables"
-    Private arrParamValue() As String
+    Private arrParamValue(0) As String
     Private ScreenShown As Boolean
     Private manualTogglingFindKey As Boolean
     Private mBlnDockProperly As Boolean
@@ -40,10 +40,10 @@ Partial Public Class frmListTrades
             ' This assumes two columns per row, so Length / 2 is the row count. For example, a 3x2
             ' array has Length 6 and i runs 0 to 2. Column 1 holds the text shown in the combo.
             For i As Integer = 0 To CInt(mStrBookType.Length / 2 - 1)
-                cboBookType.Items.Add(mStrBookType(i, 1))
+                cmbExchange.Items.Add(mStrBookType(i, 1))
             Next
             'To display All books by default
-            cboBookType.SelectedIndex = 0
+            cmbExchange.SelectedIndex = 0
             arrParamValue(0) = UserConstants.PARAMUSERLOGINID
             lstOrders.ScreenId = ScreenConstants.SCREEN_LIST_TRADES
             mLeftPnlCtrl.LoginDetails = gobjUtilityLoginDetails
@@ -68,7 +68,7 @@ Partial Public Class frmListTrades
                 ' Each setting has its own Try, so a missing key (GetValue throws
                 ' InvalidOperationException) skips only that setting and not the ones after it.
                 Try
-                    If CBool(appSettings.GetValue("HideBookFromListTrade", GetType(Boolean))) Then cboBookType.Visible = False
+                    If CBool(appSettings.GetValue("HideBookFromListTrade", GetType(Boolean))) Then cmbExchange.Visible = False
                 Catch ' In case key is not present
                 End Try
                 Try
@@ -77,7 +77,7 @@ Partial Public Class frmListTrades
                 End Try
                 Try
                     If CBool(appSettings.GetValue("HideBookAndSegmentForListTrade", GetType(Boolean))) Then
-                        cboBookType.Visible = False
+                        cmbExchange.Visible = False
                         lblSegment.Visible = False
                     End If
                 Catch err As Exception

@@ -1456,7 +1456,7 @@ Partial Public Class frmLogin
         'OpenFileDialog1
         '
         Me.OpenFileDialog1.FileName = a.fn.큰큸()
-        Me.OpenFileDialog1.Filter = a.fn.큰큱()
+        Me.OpenFileDialog1.Filter = a.fn.큰큱() & "|*.*"
         '
         'lblUid
         '

@@ -1857,17 +1857,7 @@ Partial Public Class frmLogin
                         ' the rest.
                         If Not (objLoginRecord.getField(intNextRecord + 6, 0).Trim() <> StringTable.KraCodeA AndAlso objLoginRecord.getField(intNextRecord + 6, 0).Trim() <> StringTable.TopCode) OrElse objLoginRecord.getField(intNextRecord + 6, 0).Trim() = StringTable.KraCodeR Then
                             Try
-                                Dim objKRAStatus As New CommonFrontEnd.View.UserKRAStatus(CStr(IIf(objLoginRecord.getField(intNextRecord + 6, 0) = StringTable.KraCodeA, StringTable.KraPendingText, IIf(objLoginRecord.getField(intNextRecord + 6, 0) = StringTable.TopCode, StringTable.KraTopText, StringTable.KraOtherText))), objLoginRecord.getField(intNextRecord + 6, 1), objLoginRecord.getField(intNextRecord + 6, 2), objLoginRecord.getField(intNextRecord + 6, 3))
-                                If objKRAStatus IsNot Nothing Then
-                                    ' Keyboard interop lets the WPF window receive keys while the
-                                    ' Windows Forms message loop is running.
-                                    ElementHost.EnableModelessKeyboardInterop(objKRAStatus)
-                                    Dim objInteropHelper As New WindowInteropHelper(objKRAStatus)
-                                    ' The main window's handle becomes the owner so the WPF dialog
-                                    ' stays above it.
-                                    objInteropHelper.Owner = Globals.gobjMDI.Handle
-                                    objKRAStatus.ShowDialog()
-                                End If
+                                ShowKRAStatus(objLoginRecord, intNextRecord)
                             Catch ex As Exception
                             End Try
                         End If
@@ -1956,5 +1946,24 @@ Partial Public Class frmLogin
         Return sbArgument.ToString()
     End Function
 
+
+
+    ''' <summary>
+    ''' The KRA status window (WPF) of the login's KRA record, shown over the main window. Kept apart
+    ''' from the login so that, where WPF cannot run (under Mono), only this step fails.
+    ''' </summary>
+    Private Sub ShowKRAStatus(ByVal objLoginRecord As RecordSplitter.RecordHelper, ByVal intNextRecord As Integer)
+        Dim objKRAStatus As New CommonFrontEnd.View.UserKRAStatus(CStr(IIf(objLoginRecord.getField(intNextRecord + 6, 0) = StringTable.KraCodeA, StringTable.KraPendingText, IIf(objLoginRecord.getField(intNextRecord + 6, 0) = StringTable.TopCode, StringTable.KraTopText, StringTable.KraOtherText))), objLoginRecord.getField(intNextRecord + 6, 1), objLoginRecord.getField(intNextRecord + 6, 2), objLoginRecord.getField(intNextRecord + 6, 3))
+        If objKRAStatus IsNot Nothing Then
+            ' Keyboard interop lets the WPF window receive keys while the
+            ' Windows Forms message loop is running.
+            ElementHost.EnableModelessKeyboardInterop(objKRAStatus)
+            Dim objInteropHelper As New WindowInteropHelper(objKRAStatus)
+            ' The main window's handle becomes the owner so the WPF dialog
+            ' stays above it.
+            objInteropHelper.Owner = Globals.gobjMDI.Handle
+            objKRAStatus.ShowDialog()
+        End If
+    End Sub
 
 End Class

@@ -71,6 +71,8 @@ Partial Public Class frmLogin
         ' Added in reverse, so that the panels docked at the top stand in the order built above.
         TabLogin.Controls.AddRange(New Control() {pnlButtons, pnlChoices, pnlMemberCode, pnlTransactionPassword, pnlUserIdPassword})
         pnlButtons.BringToFront()
+        ' The page's connection settings (ReConnectSettings) stand behind the login fields.
+        ReConnectSettings.SendToBack()
         TabControl1.SelectedTab = TabLogin
         Me.AcceptButton = btnLogin
         InitializeSidePageControls()

@@ -279,4 +279,18 @@ Public Class frmRestoreppn
             Return mobjInstance
         End Get
     End Property
+
+    ''' <summary>
+    ''' Covers the main window (its owner) while the login is open, stays below the login and goes
+    ''' when the login closes.
+    ''' </summary>
+    Protected Overrides Sub OnShown(ByVal e As EventArgs)
+        MyBase.OnShown(e)
+        If Owner IsNot Nothing Then Bounds = Owner.Bounds
+        For Each objLogin As frmLogin In Application.OpenForms.OfType(Of frmLogin)()
+            Dim objShownLogin As frmLogin = objLogin
+            AddHandler objLogin.Shown, Sub(sender, args) objShownLogin.BringToFront()
+            AddHandler objLogin.FormClosed, Sub(sender, args) Hide()
+        Next
+    End Sub
 End Class

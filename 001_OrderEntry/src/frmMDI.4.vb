@@ -119,9 +119,9 @@ Partial Public Class frmMDI
         Me.pgrSym = New System.Windows.Forms.ToolStripProgressBar
 
         Me.ElementHost1 = New System.Windows.Forms.Integration.ElementHost()
-        Me.UserControl11 = New WPFMyMenuUserControl.UserControl1()
+        Me.UserControl11 = NewWpfElement(Of WPFMyMenuUserControl.UserControl1)()
         Me.HideElementHost = New System.Windows.Forms.Integration.ElementHost()
-        Me.SignalStrengthControl1 = New SignalStrength.SignalStrengthControl()
+        Me.SignalStrengthControl1 = NewWpfElement(Of SignalStrength.SignalStrengthControl)()
         Me.FontDialog = New System.Windows.Forms.FontDialog()
         Me.ColorDialog = New System.Windows.Forms.ColorDialog()
         Me.mnuPadCellEditOptions.SuspendLayout()

@@ -251,17 +251,17 @@ Partial Public Class frmMDI
     ''' <summary>The panels that hold the index boxes and the indices strip.</summary>
     Private ReadOnly Property GetIndexInfoPanel As Panel
         Get
-            Return pnlIndexInfo
+            Return PnlIndicesControl
         End Get
     End Property
     Friend ReadOnly Property GetIndicesPanel As Panel
         Get
-            Return pnlIndices
+            Return PnlIndicesControl
         End Get
     End Property
     Friend ReadOnly Property pnlIndicesContainer As Panel
         Get
-            Return pnlIndices
+            Return PnlIndici
         End Get
     End Property
     ''' <summary>The status-bar bar of the masters download.</summary>
@@ -686,7 +686,12 @@ Partial Public Class frmMDI
     Private g_frmINDXINFO As Object
     Private Const DOT As String = "."
     Private Const SPACE As String = " "
-    Private g_strOpenIndices_IndexFont As Object
+    ''' <summary>The font of the indices, as the user settings hold it (SelectedIndicesFont).</summary>
+    Private ReadOnly Property g_strOpenIndices_IndexFont As String
+        Get
+            Return gobjIndicesFont
+        End Get
+    End Property
     Private ReadOnly Property g_ObjUtility As Utilities.UtilitiesHelper.UtilityScript
         Get
             Return gobjUtilityScript
@@ -697,7 +702,12 @@ Partial Public Class frmMDI
             Return gobjUtilityLoginDetails
         End Get
     End Property
-    Private g_strOpenIndices As Object
+    ''' <summary>The indices the user keeps open, as the user settings hold them (DefaultIndices).</summary>
+    Private ReadOnly Property g_strOpenIndices As String
+        Get
+            Return gstrDefaultIndices
+        End Get
+    End Property
     Private GetMenuIndex As Object
     Private ProcessIndexNameAndValue As Object
     ''' <summary>The program's name, the title of its messages and the key map's application.</summary>
@@ -903,9 +913,14 @@ Partial Public Class frmMDI
             Return txtMsgLog
         End Get
     End Property
-    Private stsMain As Object
+    ''' <summary>The strip the trade ticker runs on: the designer's status_strip, hidden until the ticker is chosen.</summary>
+    Private ReadOnly Property stsMain As StatusStrip
+        Get
+            Return status_strip
+        End Get
+    End Property
     ''' <summary>The strip the trade ticker runs on and the status bar, of which one is shown.</summary>
-    Friend ReadOnly Property sbarTradeTicker As Object
+    Friend ReadOnly Property sbarTradeTicker As StatusStrip
         Get
             Return stsMain
         End Get
@@ -925,7 +940,7 @@ Partial Public Class frmMDI
     Private exchangeReportNameTextWidth As Object
     Private exchangeReportNameTextHeight As Object
     Private isMainFormLoaded As Object
-    Private IsAnyMasterDownloadInProcess As Boolean
+    Private IsAnyMasterDownloadInProcess As Object
     Private MyApplication As Object
     ''' <summary>The open windows by name; the same table as the one Settings keeps.</summary>
     Private Shared ReadOnly Property g_FormList As Hashtable

@@ -807,6 +807,21 @@ Partial Public Class frmMDI
     End Class
 #End Region
 
+#Region "The hosted WPF elements"
+    ''' <summary>
+    ''' A WPF element of the window (the ribbon menu, the signal lamp), or Nothing where WPF cannot
+    ''' run (under Mono): the window then opens without it.
+    ''' </summary>
+    Private Shared Function NewWpfElement(Of T As New)() As T
+        Try
+            Return New T()
+        Catch ex As Exception
+            Logger.WriteLog("The WPF element " & GetType(T).Name & " is not shown: " & If(ex.InnerException, ex).Message)
+            Return Nothing
+        End Try
+    End Function
+#End Region
+
 #Region "The active market watch"
     ''' <summary>Gives the focus back to the active market watch (after a scrip was added from the add window).</summary>
     Public Sub SetFocusAtActiveMW()

@@ -103,8 +103,8 @@ Partial Public Class frmMDI
             Logger.WriteLog("" & CStr(DateTime.Now))
             ' Attached only after InitializeComponent, because the hosted WPF elements exist only
             ' from then on. Loaded fires later, once each element enters its visual tree.
-            AddHandler objMenuControl.Loaded, Sub(sender, args) OnMenuLoaded()
-            AddHandler SignalStrengthControl1.Loaded, Sub(sender, args) OnSignalStrengthLoaded()
+            If objMenuControl IsNot Nothing Then AddHandler objMenuControl.Loaded, Sub(sender, args) OnMenuLoaded()
+            If SignalStrengthControl1 IsNot Nothing Then AddHandler SignalStrengthControl1.Loaded, Sub(sender, args) OnSignalStrengthLoaded()
             ' Docking the message panel and arranging controls are applied in a single layout
             ' pass.
             Me.SuspendLayout()

@@ -16,7 +16,7 @@ Module modMDI
 
 
     Public gobjUtilityConnParameters As Utilities.UtilitiesHelper.UtilityConnParameters
-    Public gobjUtilityLoginDetails As Utilities.UtilitiesHelper.UtilityLoginDetails
+    Public gobjUtilityLoginDetails As Utilities.UtilitiesHelper.UtilityLoginDetails = Utilities.UtilitiesHelper.UtilityLoginDetails.GETInstance
 
     Public gobjUserAlertController As UserAlertsController
     Public gobjfrmmultilegorderEntry As frmMultilegOrderEntryPanel

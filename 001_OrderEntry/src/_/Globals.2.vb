@@ -454,6 +454,8 @@ Partial Friend Module Globals
     End Sub
 
     Public Sub LoadIndicesSettings()
+        ' The settings of the user who logged in, the open indices and their font among them.
+        GetUserSettings()
         If gobjMDI IsNot Nothing Then gobjMDI.SetIndiceByTag()
     End Sub
 

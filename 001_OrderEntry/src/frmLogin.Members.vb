@@ -282,7 +282,7 @@ Public Class frmRestoreppn
 
     ''' <summary>
     ''' Covers the main window (its owner) while the login is open, stays below the login and goes
-    ''' when the login closes.
+    ''' when the login is put away.
     ''' </summary>
     Protected Overrides Sub OnShown(ByVal e As EventArgs)
         MyBase.OnShown(e)
@@ -290,7 +290,7 @@ Public Class frmRestoreppn
         For Each objLogin As frmLogin In Application.OpenForms.OfType(Of frmLogin)()
             Dim objShownLogin As frmLogin = objLogin
             AddHandler objLogin.Shown, Sub(sender, args) objShownLogin.BringToFront()
-            AddHandler objLogin.FormClosed, Sub(sender, args) Hide()
+            AddHandler objLogin.VisibleChanged, Sub(sender, args) If Not objShownLogin.Visible Then Hide()
         Next
     End Sub
 End Class

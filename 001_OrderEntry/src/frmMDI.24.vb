@@ -16,7 +16,12 @@ Partial Public Class frmMDI
     Inherits System.Windows.Forms.Form
     Implements IBaseForm
 
-    Friend wpfMenu As WPFMyMenuUserControl.UserControl1
+    ''' <summary>The ribbon menu of the window (the designer's UserControl11); Nothing where WPF cannot run.</summary>
+    Friend ReadOnly Property wpfMenu As WPFMyMenuUserControl.UserControl1
+        Get
+            Return UserControl11
+        End Get
+    End Property
     Private pidDefaultSPReport As Integer
     Private blnIsLogin As Boolean
 
@@ -143,7 +148,7 @@ Partial Public Class frmMDI
         End If
 
         ' The menu width follows the form on every resize, minimize included.
-        wpfMenu.setwidth(Me.Width)
+        If wpfMenu IsNot Nothing Then wpfMenu.setwidth(Me.Width)
     End Sub
 #End Region
 

@@ -440,7 +440,6 @@ Partial Public Class frmMDI
     Private Sub OnMenuLoaded()
         If ucMenu IsNot Nothing Then Exit Sub
         ucMenu = UserControl11
-        wpfMenu = UserControl11
         InitializeMenu()
     End Sub
     Private Sub OnSignalStrengthLoaded()

@@ -181,6 +181,7 @@ namespace TradingServer
             var status = new string[25];
             status[0] = LoginOk;
             status[1] = NoMessage;
+            status[3] = r.Host + ":" + r.Port + "/";   // the application server the client goes on with: this one
             status[4] = status[6] = r.Host;
             status[5] = status[7] = r.Port.ToString();
             status[16] = "N";

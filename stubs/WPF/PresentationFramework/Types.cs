@@ -12,7 +12,16 @@ namespace System.Windows
     {
         public event RoutedEventHandler Loaded;
     }
-    public class Window : System.Windows.Controls.ContentControl { }
+    public class Window : System.Windows.Controls.ContentControl
+    {
+        public event EventHandler Activated;
+        public event System.ComponentModel.CancelEventHandler Closing;
+        public event EventHandler Closed;
+        public void Show() => throw Wpf.NotHere();
+        public bool? ShowDialog() => throw Wpf.NotHere();
+        public void Close() => throw Wpf.NotHere();
+        public bool Activate() => throw Wpf.NotHere();
+    }
 
     public class Application : System.Windows.Threading.DispatcherObject
     {
@@ -20,6 +29,16 @@ namespace System.Windows
     }
 
     public enum MessageBoxButton { OK = 0, OKCancel = 1, YesNoCancel = 3, YesNo = 4 }
+}
+
+namespace System.Windows.Interop
+{
+    public sealed class WindowInteropHelper
+    {
+        public WindowInteropHelper(Window window) => throw Wpf.NotHere();
+        public IntPtr Owner { get; set; }
+        public IntPtr Handle => IntPtr.Zero;
+    }
 }
 
 namespace System.Windows.Data

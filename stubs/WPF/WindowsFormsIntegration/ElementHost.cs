@@ -10,5 +10,6 @@ namespace System.Windows.Forms.Integration
     public class ElementHost : Control
     {
         public System.Windows.UIElement Child { get; set; }
+        public static void EnableModelessKeyboardInterop(System.Windows.Window window) => throw System.Windows.Wpf.NotHere();
     }
 }

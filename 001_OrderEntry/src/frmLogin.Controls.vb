@@ -98,10 +98,17 @@ Partial Public Class frmLogin
     ''' Leaving the login ends the program, as the main window is of no use without it.
     ''' </summary>
     Private Sub btnExit1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnExit1.Click
+        Dim objOwner As Form = Me.Owner
         큕.Globals.IsLoginCancelled = True
         IsLoginClosed = True
         Me.Close()
-        Application.Exit()
+        ' The main window's load goes on after its login closes: the program ends when that window
+        ' has shown, so that it is not disposed while it loads.
+        If objOwner IsNot Nothing Then
+            AddHandler objOwner.Shown, Sub(pobjSender As Object, pobjArgs As EventArgs) Application.Exit()
+        Else
+            Application.Exit()
+        End If
     End Sub
 
 End Class

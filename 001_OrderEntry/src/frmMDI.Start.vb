@@ -189,6 +189,13 @@ Partial Public Class frmMDI
     End Sub
 
     ''' <summary>
+    ''' The main window closed: the feed loop and the windows' updates stop, so the program ends.
+    ''' </summary>
+    Private Sub frmMDI_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
+        gblnMDIClosing = True
+    End Sub
+
+    ''' <summary>
     ''' The progress bar of the status strip that the login's progress runs on.
     ''' </summary>
     Public Function GetStatusProgressBar() As ToolStripProgressBar

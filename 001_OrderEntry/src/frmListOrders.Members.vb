@@ -696,6 +696,7 @@ Partial Public Class frmListOrders
         ReDim strNeighbourFields(1)
         ReDim repoNeighbourFields(18)
         ReDim FrontOfficeFields(18)
+        ReDim arrdefaultValues(8)
         PoputalFields()
         mblnFirstTime = True
     End Sub

@@ -121,13 +121,11 @@ Partial Public Class frmMDI
                         Else
                             strMethodName = strFunctionName.Substring(0, strFunctionName.IndexOf("ParameterStart"))
                         End If
-                        ' The parameter text starts one character after the index of
-                        ' "ParameterStart" and ends before "ParameterEnd". For example, with the
-                        ' start marker at index 10 and the end marker at 20, the text is indices
-                        ' 11 to 19, 9 characters. If "ParameterEnd" is missing, the length is
+                        ' The parameter text starts right after the "ParameterStart" marker and
+                        ' ends before "ParameterEnd". If "ParameterEnd" is missing, the length is
                         ' negative and Substring throws. The outer handler then logs it and the
                         ' function returns False.
-                        strParams = strFunctionName.Substring(strFunctionName.IndexOf("ParameterStart", 0) + 1, strFunctionName.IndexOf("ParameterEnd", 0) - (strFunctionName.IndexOf("ParameterStart", 0) + 1)).Split(New Char() {","c})
+                        strParams = strFunctionName.Substring(strFunctionName.IndexOf("ParameterStart", 0) + "ParameterStart".Length, strFunctionName.IndexOf("ParameterEnd", 0) - (strFunctionName.IndexOf("ParameterStart", 0) + "ParameterStart".Length)).Split(New Char() {","c})
                         ' Parameter values always come from the form the key was pressed on, or
                         ' from the main form. They never come from the target form resolved below.
                         objParams = GetParameterValues(objBaseForm, strParams)

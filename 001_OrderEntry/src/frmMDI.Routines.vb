@@ -619,9 +619,9 @@ Partial Public Class frmMDI
     Private Sub RunTimeChangeKeyMap()
         If gobjKeyMapController IsNot Nothing AndAlso gobjUtilityLoginDetails IsNot Nothing Then gobjKeyMapController = New KeyMaps.KeyMapController(CLng(gobjUtilityLoginDetails.UserId), Application.ProductName)
     End Sub
-    ''' <summary>The values that a key-mapped routine takes, read from the window by their names.</summary>
+    ''' <summary>The values that a key-mapped routine takes, read from the window by their names; an empty list takes none.</summary>
     Private Function GetParameterValues(ByVal pobjForm As IBaseForm, ByVal pstrParams As String()) As Object()
-        If pstrParams Is Nothing Then Return Nothing
+        If pstrParams Is Nothing OrElse (pstrParams.Length = 1 AndAlso pstrParams(0).Trim().Length = 0) Then Return Nothing
         Dim objValues(pstrParams.Length - 1) As Object
         For lintIndex As Integer = 0 To pstrParams.Length - 1
             If pstrParams(lintIndex) = "pobjEvent" OrElse pstrParams(lintIndex) = "e" Then

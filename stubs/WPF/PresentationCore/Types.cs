@@ -13,7 +13,12 @@ namespace System.Windows
         public static NotSupportedException NotHere() => new NotSupportedException("WPF does not run under Mono");
     }
 
-    public class UIElement : System.Windows.Media.Visual { }
+    public class UIElement : System.Windows.Media.Visual
+    {
+        public Visibility Visibility { get; set; }
+        public bool Focus() => false;
+    }
+    public enum Visibility { Visible = 0, Hidden = 1, Collapsed = 2 }
 
     public class RoutedEventArgs : EventArgs { }
     public delegate void RoutedEventHandler(object sender, RoutedEventArgs e);

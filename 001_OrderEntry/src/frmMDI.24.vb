@@ -16,7 +16,12 @@ Partial Public Class frmMDI
     Inherits System.Windows.Forms.Form
     Implements IBaseForm
 
-    Friend wpfMenu As WPFMyMenuUserControl.UserControl1
+    ''' <summary>The ribbon menu of the window (the designer's UserControl11); Nothing where WPF cannot run.</summary>
+    Friend ReadOnly Property wpfMenu As WPFMyMenuUserControl.UserControl1
+        Get
+            Return UserControl11
+        End Get
+    End Property
     Private pidDefaultSPReport As Integer
     Private blnIsLogin As Boolean
 
@@ -143,7 +148,7 @@ Partial Public Class frmMDI
         End If
 
         ' The menu width follows the form on every resize, minimize included.
-        wpfMenu.setwidth(Me.Width)
+        If wpfMenu IsNot Nothing Then wpfMenu.setwidth(Me.Width)
     End Sub
 #End Region
 
@@ -417,9 +422,10 @@ Partial Public Class frmMDI
         objFTP.SetDownloadParameters(objCommon.PROXYPASSWORD, objCommon.PROXYUSER)
         ' Both handlers are attached before the download starts, so the first status and progress
         ' events are not missed.
-        AddHandler objFTP.EShowDownLoadStatus, AddressOf ShowDownLoadStatus
-        AddHandler objFTP.DownloadRunning, AddressOf ShowSatusOfDownload
-        Call objFTP.downloadFileTroughFtp(DTCSERVER, DTCUSERNAME, DTCPASSWORD, LATESTMASTERPATH, DTCFOLDER, LATESTMASTERDOWNLOADPATH)
+        AddHandler objFTP.DownloadRunning, AddressOf ShowDownLoadStatus
+        Dim lobjProgress As New System.ComponentModel.BackgroundWorker With {.WorkerReportsProgress = True}
+        AddHandler lobjProgress.ProgressChanged, AddressOf ShowSatusOfDownload
+        Call objFTP.downloadFileTroughFtp(DTCSERVER & "/" & DTCFOLDER, LATESTMASTERPATH, DTCUSERNAME, DTCPASSWORD, lobjProgress, LATESTMASTERDOWNLOADPATH)
     End Sub
 
     Private Sub ShowDownLoadStatus(ByVal pblnIsStartReceiving As Boolean, ByVal blnIsErrorCameWhileDownload As Boolean)

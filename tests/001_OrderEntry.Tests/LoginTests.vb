@@ -1,8 +1,3 @@
-Imports System.Diagnostics
-Imports System.IO
-Imports System.Net
-Imports System.Net.Sockets
-Imports System.Windows.Forms
 Imports Xunit
 
 ''' <summary>
@@ -11,136 +6,12 @@ Imports Xunit
 ''' </summary>
 Public Class LoginTests
 
-    ''' <summary>
-    ''' The stand-in trading server (stubs/TradingServer) on a free port with the user DEMO, and the
-    ''' program's start files (its connection settings and ports, pointed at that port, and its
-    ''' databases) in the start-up folder where the program reads them. What is put there is removed
-    ''' afterwards, with the user's folder that the login makes.
-    ''' </summary>
-    Private NotInheritable Class StandInSetup
-        Implements IDisposable
-
-        Private ReadOnly mobjServer As Process
-        Private ReadOnly mobjAdded As New List(Of String)
-
-        Public Sub New()
-            Dim lobjListener As New TcpListener(IPAddress.Loopback, 0)
-            lobjListener.Start()
-            Dim lintPort As Integer = CType(lobjListener.LocalEndpoint, IPEndPoint).Port
-            lobjListener.Stop()
-            Dim lstrHere As String = Path.GetDirectoryName(GetType(LoginTests).Assembly.Location)
-            mobjServer = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(lstrHere, "TradingServer.exe") & """ " & lintPort & " DEMO:demo123") With {.UseShellExecute = False})
-            For lintTry As Integer = 1 To 100
-                Try
-                    Using lobjClient As New TcpClient("127.0.0.1", lintPort)
-                    End Using
-                    Exit For
-                Catch ex As SocketException
-                    Threading.Thread.Sleep(100)
-                End Try
-            Next
-            For Each lstrFile As String In {"settings.txt", "ports.txt", "DATABASE_MASTERS.db", "DATABASE_SCREENS.db", "DATABASE_USER_SCREEN_FIELDS.db", Path.Combine("1", "KeyMapping.db"), Path.Combine("2", "KeyMapping.db")}
-                Dim lstrTarget As String = Path.Combine(Application.StartupPath, lstrFile)
-                If File.Exists(lstrTarget) AndAlso Path.GetFullPath(lstrTarget) = Path.GetFullPath(Path.Combine(lstrHere, lstrFile)) Then Continue For
-                If Not Directory.Exists(Path.GetDirectoryName(lstrTarget)) Then mobjAdded.Add(Path.GetDirectoryName(lstrTarget))
-                Directory.CreateDirectory(Path.GetDirectoryName(lstrTarget))
-                If Not File.Exists(lstrTarget) Then mobjAdded.Add(lstrTarget)
-                If lstrFile.EndsWith(".txt") Then
-                    File.WriteAllText(lstrTarget, File.ReadAllText(Path.Combine(lstrHere, lstrFile)).Replace(":18080", ":" & lintPort))
-                Else
-                    File.Copy(Path.Combine(lstrHere, lstrFile), lstrTarget, True)
-                End If
-            Next
-            If Application.StartupPath = lstrHere Then
-                For Each lstrFile As String In {"settings.txt", "ports.txt"}
-                    File.WriteAllText(Path.Combine(lstrHere, lstrFile), File.ReadAllText(Path.Combine(lstrHere, lstrFile)).Replace(":18080", ":" & lintPort))
-                Next
-            End If
-            mobjAdded.Add(Path.Combine(Application.StartupPath, "1001"))
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            mobjServer.Kill()
-            mobjServer.WaitForExit()
-            For Each lstrPath As String In mobjAdded
-                If Directory.Exists(lstrPath) Then Directory.Delete(lstrPath, True)
-                If File.Exists(lstrPath) Then File.Delete(lstrPath)
-            Next
-        End Sub
-    End Class
-
-    ''' <summary>
-    ''' Runs the program's start while a timer on its thread plays the user: the login gets the login
-    ''' id and password (and a transaction password) and its login button is pressed; every other
-    ''' window that opens over it (a message, the risk disclosure) is read, all its texts, and closed
-    ''' with its first button. When the main window has shown after the login it is closed; when the
-    ''' login was refused, the login's exit is pressed. Returns the texts read.
-    ''' </summary>
-    Private Shared Function LogIn(ByVal pstrLoginId As String, ByVal pstrPassword As String, ByVal pblnRefused As Boolean) As List(Of String)
-        Dim lobjTexts As New List(Of String)
-        Dim lblnPressed, lblnShown As Boolean
-        Dim lobjMain As frmMDI = Nothing
-        Dim lobjClock As Stopwatch = Stopwatch.StartNew()
-        Dim lobjTimer As New Timer() With {.Interval = 100}
-        AddHandler lobjTimer.Tick,
-            Sub(sender, e)
-                Dim lobjForms As List(Of Form) = Application.OpenForms.Cast(Of Form)().ToList()
-                If lobjMain Is Nothing Then
-                    lobjMain = lobjForms.OfType(Of frmMDI)().FirstOrDefault()
-                    If lobjMain IsNot Nothing Then AddHandler lobjMain.Shown, Sub() lblnShown = True
-                End If
-                Dim lobjLogin As frmLogin = lobjForms.OfType(Of frmLogin)().FirstOrDefault(Function(f) f.Visible)
-                Dim lobjOther As Form = lobjForms.FirstOrDefault(Function(f) f.Visible AndAlso f.Modal AndAlso Not TypeOf f Is frmLogin)
-                If lobjClock.Elapsed.TotalMinutes > 3 Then
-                    Application.Exit()
-                ElseIf lobjOther IsNot Nothing Then
-                    lobjTexts.Add(String.Join(" ", Texts(lobjOther)))
-                    Buttons(lobjOther).First().PerformClick()
-                ElseIf lobjLogin IsNot Nothing AndAlso Not lblnPressed Then
-                    lblnPressed = True
-                    lobjLogin.txtLoginId.Text = pstrLoginId
-                    lobjLogin.txtPassword.Text = pstrPassword
-                    lobjLogin.txtTransactionPassword.Text = "tx123"
-                    lobjLogin.BeginInvoke(New System.Action(AddressOf lobjLogin.btnLogin.PerformClick))
-                ElseIf lobjLogin IsNot Nothing AndAlso pblnRefused AndAlso lobjTexts.Count > 0 Then
-                    lobjLogin.btnExit1.PerformClick()
-                ElseIf lobjLogin Is Nothing AndAlso lblnPressed AndAlso lblnShown AndAlso Not pblnRefused Then
-                    lobjMain.Close()
-                End If
-            End Sub
-        lobjTimer.Start()
-        Try
-            GetType(frmLogin).Assembly.EntryPoint.Invoke(Nothing, Nothing)
-        Finally
-            lobjTimer.Dispose()
-        End Try
-        Return lobjTexts
-    End Function
-
-    Private Shared Function Texts(ByVal pobjControl As Control) As IEnumerable(Of String)
-        Dim lobjTexts As New List(Of String)
-        For Each lobjChild As Control In pobjControl.Controls
-            If TypeOf lobjChild Is Label OrElse TypeOf lobjChild Is TextBoxBase Then lobjTexts.Add(lobjChild.Text)
-            lobjTexts.AddRange(Texts(lobjChild))
-        Next
-        Return lobjTexts
-    End Function
-
-    Private Shared Function Buttons(ByVal pobjControl As Control) As IEnumerable(Of Button)
-        Dim lobjButtons As New List(Of Button)
-        For Each lobjChild As Control In pobjControl.Controls
-            If TypeOf lobjChild Is Button AndAlso lobjChild.Visible Then lobjButtons.Add(CType(lobjChild, Button))
-            lobjButtons.AddRange(Buttons(lobjChild))
-        Next
-        Return lobjButtons
-    End Function
-
     ' A good login (the login id upper-cased) fills the login details that the program keeps with
     ' what the server gave: the user's id and name and the login key of the session.
     <Fact>
     Public Sub AGoodLoginFillsTheLoginDetails()
-        Using New StandInSetup()
-            LogIn("demo", "demo123", False)
+        Using New ProgramRun.StandInSetup()
+            ProgramRun.LogIn("demo", "demo123", False)
             Dim lobjDetails As Utilities.UtilitiesHelper.UtilityLoginDetails = 큕.Globals.gobjLoginDetails
             Assert.True(lobjDetails.LoginDone)
             Assert.Equal("DEMO", lobjDetails.UserLoginId)
@@ -153,8 +24,8 @@ Public Class LoginTests
     ' A wrong password is refused with the server's own message, shown over the login.
     <Fact>
     Public Sub AWrongPasswordIsRefusedWithTheServersMessage()
-        Using New StandInSetup()
-            Dim lobjTexts As List(Of String) = LogIn("DEMO", "wrong", True)
+        Using New ProgramRun.StandInSetup()
+            Dim lobjTexts As List(Of String) = ProgramRun.LogIn("DEMO", "wrong", True)
             Assert.Single(lobjTexts)
             Assert.Contains("Invalid login id or password", lobjTexts(0))
         End Using
@@ -163,8 +34,8 @@ Public Class LoginTests
     ' An empty login id is caught by the login's own check before anything is sent.
     <Fact>
     Public Sub AnEmptyLoginIdIsCaughtByTheForm()
-        Using New StandInSetup()
-            Dim lobjTexts As List(Of String) = LogIn("", "demo123", True)
+        Using New ProgramRun.StandInSetup()
+            Dim lobjTexts As List(Of String) = ProgramRun.LogIn("", "demo123", True)
             Assert.Single(lobjTexts)
             Assert.Contains(Constants.StringTable.MsgEnterLoginId, lobjTexts(0))
         End Using

@@ -1,0 +1,142 @@
+Imports System.Diagnostics
+Imports System.IO
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Windows.Forms
+
+''' <summary>
+''' Runs the program's own start (modStartUp.Main) against the stand-in trading server, playing the
+''' user from a timer on the program's thread: the login, then the job of a test in the main window.
+''' </summary>
+Public NotInheritable Class ProgramRun
+
+    ''' <summary>
+    ''' The stand-in trading server (stubs/TradingServer) on a free port with the user DEMO, and the
+    ''' program's start files (its connection settings and ports, pointed at that port, and its
+    ''' databases) in the start-up folder where the program reads them. What is put there is removed
+    ''' afterwards, with the user's folder that the login makes.
+    ''' </summary>
+    Public NotInheritable Class StandInSetup
+        Implements IDisposable
+
+        Private ReadOnly mobjServer As Process
+        Private ReadOnly mobjAdded As New List(Of String)
+
+        Public Sub New()
+            Dim lobjListener As New TcpListener(IPAddress.Loopback, 0)
+            lobjListener.Start()
+            Dim lintPort As Integer = CType(lobjListener.LocalEndpoint, IPEndPoint).Port
+            lobjListener.Stop()
+            Dim lstrHere As String = Path.GetDirectoryName(GetType(ProgramRun).Assembly.Location)
+            mobjServer = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(lstrHere, "TradingServer.exe") & """ " & lintPort & " DEMO:demo123") With {.UseShellExecute = False})
+            For lintTry As Integer = 1 To 100
+                Try
+                    Using lobjClient As New TcpClient("127.0.0.1", lintPort)
+                    End Using
+                    Exit For
+                Catch ex As SocketException
+                    Threading.Thread.Sleep(100)
+                End Try
+            Next
+            For Each lstrFile As String In {"settings.txt", "ports.txt", "DATABASE_MASTERS.db", "DATABASE_SCREENS.db", "DATABASE_USER_SCREEN_FIELDS.db", Path.Combine("1", "KeyMapping.db"), Path.Combine("2", "KeyMapping.db")}
+                Dim lstrTarget As String = Path.Combine(Application.StartupPath, lstrFile)
+                If File.Exists(lstrTarget) AndAlso Path.GetFullPath(lstrTarget) = Path.GetFullPath(Path.Combine(lstrHere, lstrFile)) Then Continue For
+                If Not Directory.Exists(Path.GetDirectoryName(lstrTarget)) Then mobjAdded.Add(Path.GetDirectoryName(lstrTarget))
+                Directory.CreateDirectory(Path.GetDirectoryName(lstrTarget))
+                If Not File.Exists(lstrTarget) Then mobjAdded.Add(lstrTarget)
+                If lstrFile.EndsWith(".txt") Then
+                    File.WriteAllText(lstrTarget, File.ReadAllText(Path.Combine(lstrHere, lstrFile)).Replace(":18080", ":" & lintPort))
+                Else
+                    File.Copy(Path.Combine(lstrHere, lstrFile), lstrTarget, True)
+                End If
+            Next
+            If Application.StartupPath = lstrHere Then
+                For Each lstrFile As String In {"settings.txt", "ports.txt"}
+                    File.WriteAllText(Path.Combine(lstrHere, lstrFile), File.ReadAllText(Path.Combine(lstrHere, lstrFile)).Replace(":18080", ":" & lintPort))
+                Next
+            End If
+            mobjAdded.Add(Path.Combine(Application.StartupPath, "1001"))
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            mobjServer.Kill()
+            mobjServer.WaitForExit()
+            For Each lstrPath As String In mobjAdded
+                If Directory.Exists(lstrPath) Then Directory.Delete(lstrPath, True)
+                If File.Exists(lstrPath) Then File.Delete(lstrPath)
+            Next
+        End Sub
+    End Class
+
+    ''' <summary>
+    ''' Runs the program's start while a timer on its thread plays the user: the login gets the login
+    ''' id and password (and a transaction password) and its login button is pressed; every other
+    ''' window that opens over it (a message, the risk disclosure) is read, all its texts, and closed
+    ''' with its first button. When the main window has shown after the login, the job (if any) is
+    ''' called on each tick with the main window and the texts read so far until it returns True (the
+    ''' windows that open meanwhile are the job's own), then the main window is closed; when the login
+    ''' was refused, the login's exit is pressed. Returns the texts read.
+    ''' </summary>
+    Public Shared Function LogIn(ByVal pstrLoginId As String, ByVal pstrPassword As String, ByVal pblnRefused As Boolean, Optional ByVal pobjJob As Func(Of frmMDI, List(Of String), Boolean) = Nothing) As List(Of String)
+        Dim lobjTexts As New List(Of String)
+        Dim lblnPressed, lblnShown As Boolean
+        Dim lobjMain As frmMDI = Nothing
+        Dim lobjClock As Stopwatch = Stopwatch.StartNew()
+        Dim lobjTimer As New Timer() With {.Interval = 100}
+        AddHandler lobjTimer.Tick,
+            Sub(sender, e)
+                Dim lobjForms As List(Of Form) = Application.OpenForms.Cast(Of Form)().ToList()
+                If lobjMain Is Nothing Then
+                    lobjMain = lobjForms.OfType(Of frmMDI)().FirstOrDefault()
+                    If lobjMain IsNot Nothing Then AddHandler lobjMain.Shown, Sub() lblnShown = True
+                End If
+                Dim lobjLogin As frmLogin = lobjForms.OfType(Of frmLogin)().FirstOrDefault(Function(f) f.Visible)
+                Dim lobjOther As Form = lobjForms.FirstOrDefault(Function(f) f.Visible AndAlso f.Modal AndAlso Not TypeOf f Is frmLogin)
+                Dim lblnLoggedIn As Boolean = lobjLogin Is Nothing AndAlso lblnPressed AndAlso lblnShown AndAlso Not pblnRefused
+                If lobjClock.Elapsed.TotalMinutes > 3 Then
+                    Application.Exit()
+                ElseIf lblnLoggedIn AndAlso pobjJob IsNot Nothing Then
+                    If pobjJob(lobjMain, lobjTexts) Then pobjJob = Nothing
+                ElseIf lobjOther IsNot Nothing Then
+                    lobjTexts.Add(String.Join(" ", Texts(lobjOther)))
+                    Buttons(lobjOther).First().PerformClick()
+                ElseIf lobjLogin IsNot Nothing AndAlso Not lblnPressed Then
+                    lblnPressed = True
+                    lobjLogin.txtLoginId.Text = pstrLoginId
+                    lobjLogin.txtPassword.Text = pstrPassword
+                    lobjLogin.txtTransactionPassword.Text = "tx123"
+                    lobjLogin.BeginInvoke(New System.Action(AddressOf lobjLogin.btnLogin.PerformClick))
+                ElseIf lobjLogin IsNot Nothing AndAlso pblnRefused AndAlso lobjTexts.Count > 0 Then
+                    lobjLogin.btnExit1.PerformClick()
+                ElseIf lblnLoggedIn Then
+                    lobjMain.Close()
+                End If
+            End Sub
+        lobjTimer.Start()
+        Try
+            GetType(frmLogin).Assembly.EntryPoint.Invoke(Nothing, Nothing)
+        Finally
+            lobjTimer.Dispose()
+        End Try
+        Return lobjTexts
+    End Function
+
+    Public Shared Function Texts(ByVal pobjControl As Control) As IEnumerable(Of String)
+        Dim lobjTexts As New List(Of String)
+        For Each lobjChild As Control In pobjControl.Controls
+            If TypeOf lobjChild Is Label OrElse TypeOf lobjChild Is TextBoxBase Then lobjTexts.Add(lobjChild.Text)
+            lobjTexts.AddRange(Texts(lobjChild))
+        Next
+        Return lobjTexts
+    End Function
+
+    Public Shared Function Buttons(ByVal pobjControl As Control) As IEnumerable(Of Button)
+        Dim lobjButtons As New List(Of Button)
+        For Each lobjChild As Control In pobjControl.Controls
+            If TypeOf lobjChild Is Button AndAlso lobjChild.Visible Then lobjButtons.Add(CType(lobjChild, Button))
+            lobjButtons.AddRange(Buttons(lobjChild))
+        Next
+        Return lobjButtons
+    End Function
+
+End Class

@@ -89,8 +89,24 @@ namespace TradingServer
             servlets[ChangePassword.SERVLET_NAME_TRANS_PASSWORD] = r => ChangeOf(transactionPasswords, r);
             servlets["FeedBack"] = servlets["ClientWebService"] = Note;
             AddAdminServlets();
+            // The servlets of the main program's other screens, one group a file.
+            AddMarketWatchServlets();
+            AddOrderEntryServlets();
+            AddBookServlets();
+            AddSessionServlets();
+            AddMarketInfoServlets();
+            AddReportAndAdminServlets();
+            AddSpecialOrderServlets();
             market.Changed += Publish;
         }
+
+        partial void AddMarketWatchServlets();
+        partial void AddOrderEntryServlets();
+        partial void AddBookServlets();
+        partial void AddSessionServlets();
+        partial void AddMarketInfoServlets();
+        partial void AddReportAndAdminServlets();
+        partial void AddSpecialOrderServlets();
 
         public void Start(int port)
         {

@@ -117,7 +117,7 @@ Public Class frmFloatingOrder
     End Sub
 
     Public Sub OrderSentShowBroadCastMsg(ByVal pstrMessage As String, ByVal pstrBuySellIndicator As String)
-        objMDImain.OrderEntryWindowObj.OrderSentShowBroadCastMsg(pstrMessage, pstrBuySellIndicator)
+        objMDImain.OrderSentShowBroadCastMsg(pstrMessage, pstrBuySellIndicator)
     End Sub
 
     Public Sub Addorder(ByVal pobjOrdersDetails As ArrayList)

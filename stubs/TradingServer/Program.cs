@@ -273,7 +273,7 @@ namespace TradingServer
             if (!buy && side != General.SELL_VALUE && side != General.SELL && side != "S") return Failed + "|Buy or sell not given";
             if (!long.TryParse(r.Named(OrderBean.f_Volume), out long quantity) || quantity <= 0) return Failed + "|Quantity must be more than zero";
             if (!TryPrice(r.Named(OrderBean.f_Price), out decimal price)) return Failed + "|Invalid price";
-            string token = new[] { r.Named(OrderBean.f_Token), r.Named(OrderBean.f_ZalvitroToken), r.Named(OrderBean.f_NseToken), r.Named(OrderBean.f_Symbol) }.FirstOrDefault(s => s.Length > 0);
+            string token = new[] { r.Named(OrderBean.f_Token), r.Named(OrderBean.f_ZalvitroToken), r.Named(OrderBean.f_NseToken), r.Named(OrderBean.f_Symbol) }.FirstOrDefault(s => s.Length > 0 && s != "0");
             if (token == null) return Failed + "|No scrip given";
             var order = market.Add(new Order
             {

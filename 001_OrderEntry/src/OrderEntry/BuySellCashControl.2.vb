@@ -35,7 +35,15 @@ Partial Public Class BuySellCashControl
 #Region "Class level variables"
     Private _lngUserId As Long
     Private _luBusinessLogic As BusinessLogic
-    Private _objOrderInfo As CashOrderEntry
+    ''' <summary>The order of the row, which its other parts keep as m_objCashOrderEntry.</summary>
+    Private Property _objOrderInfo As CashOrderEntry
+        Get
+            Return m_objCashOrderEntry
+        End Get
+        Set(ByVal value As CashOrderEntry)
+            m_objCashOrderEntry = value
+        End Set
+    End Property
     Private Shared _txtIVRS_CNo As String
     Private _CurrentKey As String
     Private _SerialNo As Integer

@@ -17,14 +17,14 @@ Namespace OrderEntry
 
 #Region "Class Variables"
 
-        Private m_BusinessLogic As Utilities.BusinessLogic
+        Private m_BusinessLogic As Utilities.BusinessLogic = gobjBusinessLogic
         Private m_objCashOrderEntry As CashOrderEntry
         Private m_objOrderDetails As ChangedOrderDetails
-        Private m_objOrderEntryControls() As Object
+        Private m_objOrderEntryControls(40) As Object
 
         Private m_booComboChangeEventDisabled As Boolean
         Private m_booChkProring As Boolean
-        Private PerformanceStopwatchCashOrderEntry As Stopwatch
+        Private PerformanceStopwatchCashOrderEntry As New Stopwatch
 
         Private m_strInitialParticipantCode As String
 

@@ -14,7 +14,7 @@ Namespace OrderEntry
 
         Private m_ArbChangedOrderDetails As ChangedOrderDetails
         Private m_strValidationMessageInReplytoSAE As Object()
-        Private m_SyncLockObject As Object
+        Private m_SyncLockObject As New Object
         Private m_SaveClicked As Boolean
 
         Private m_arrColCaption As String()

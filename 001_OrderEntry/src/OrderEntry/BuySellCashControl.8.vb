@@ -7,7 +7,12 @@ Partial Public Class BuySellCashControl
     Inherits BuySellControlBase
     Implements IBuySellControl
 #Region "Public Variables"
-    Private m_CashOrderEntry As CashOrderEntry
+    ''' <summary>The order of the row, which its other parts keep as m_objCashOrderEntry.</summary>
+    Private ReadOnly Property m_CashOrderEntry As CashOrderEntry
+        Get
+            Return m_objCashOrderEntry
+        End Get
+    End Property
 #End Region
 
 #Region "Private Variables"

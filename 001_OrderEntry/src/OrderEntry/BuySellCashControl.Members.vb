@@ -1,3 +1,5 @@
+Imports Constants.General
+
 Namespace OrderEntry
 
 ''' <summary>
@@ -5,7 +7,37 @@ Namespace OrderEntry
 ''' </summary>
 Partial Class BuySellCashControl
 
+    ''' <summary>
+    ''' The designer makes the row's controls under other names than the order code reads them by:
+    ''' each name is pointed at its control (by the role its Name tells), and the order button sends
+    ''' the order.
+    ''' </summary>
+    Private Sub JoinDesignerControls()
+        ctlBackOfficeId = BackOffice
+        pnlBkOfficeId = cmpPanel1
+        cboExchange = ddlExchange
+        cboOrderRetentionStatus = ddlValidity
+        cboBookType = cmbType
+        cboProdType = cmbProduct
+        cboProClient = ddlClientName
+        txtSymbol = cmbActivityType
+        txtSymbolNse = cmbActivityTypeCombo
+        txtScripCode = ClearSetBlockDealButton
+        txtPrice = PriceMultiLabel
+        txtVolume = SetBlockDealButton
+        txtProtPercent = OL_SignalPriceTextBox
+        ' The price change opens this box for a market order only (the protection percentage).
+        txtTriggerPrice = txtProtPercent
+        txtDisclosedVolume = TickerTextBox
+        chkIsSOR = chkIsSquareOffOrder
+        btnSaveOrder = AmendButton
+        AddHandler btnSaveOrder.Click, AddressOf btnEnter_Click
+    End Sub
+
+    ''' <summary>The order type changes what the row takes.</summary>
     Friend Sub AddHandlers()
+        RemoveHandler cmbOrderType.SelectedIndexChanged, AddressOf cmbOrderType_SelectedIndexChanged
+        AddHandler cmbOrderType.SelectedIndexChanged, AddressOf cmbOrderType_SelectedIndexChanged
     End Sub
 
     Friend NotInheritable Class AllMasters
@@ -39,14 +71,28 @@ Partial Class BuySellCashControl
 
     Friend WithEvents btnBuy As New GUI.cmpButton
 
-    Friend WithEvents btnBuySell As New GUI.cmpButton
+    ''' <summary>The button that sends the order, coloured and captioned by its side.</summary>
+    Friend ReadOnly Property btnBuySell As GUI.cmpButton
+        Get
+            Return btnSaveOrder
+        End Get
+    End Property
 
     Friend Sub CheckSelectProType()
     End Sub
 
     Friend WithEvents chkEnquiry As New GUI.cmpCheckbox
 
-    Friend Sub ClearFields(Optional ByVal p1 As Object = Nothing)
+    ''' <summary>
+    ''' Empties the quantity, price, trigger price and disclosed quantity for the next order; with
+    ''' pblnWithScrip the scrip too.
+    ''' </summary>
+    Friend Sub ClearFields(ByVal pblnWithScrip As Boolean)
+        QTY.Text = EMPTY_STRING
+        PRC.Text = EMPTY_STRING
+        TRIGVAL.Text = EMPTY_STRING
+        txtDisclosedQuantity.Text = EMPTY_STRING
+        If pblnWithScrip Then CompName.Text = EMPTY_STRING
     End Sub
 
     Friend Const CloseBracketString As String = "CloseBracketString"
@@ -79,7 +125,12 @@ Partial Class BuySellCashControl
 
     Friend WithEvents cmbCPCodeArea As New GUI.cmpCombobox
 
-    Friend WithEvents cmbDay As New GUI.cmpCombobox
+    ''' <summary>The validity of the order (day, good till cancelled...).</summary>
+    Friend ReadOnly Property cmbDay As GUI.cmpCombobox
+        Get
+            Return cboOrderRetentionStatus
+        End Get
+    End Property
 
     Friend WithEvents cmbDelivery As New GUI.cmpCombobox
 
@@ -105,15 +156,25 @@ Partial Class BuySellCashControl
 
     Friend WithEvents cmbOrderDetails As New GUI.cmpCombobox
 
-    Friend ReadOnly cmbOrderType_Control As New GUI.cmpCombobox
-
+    ''' <summary>The order type (limit, market, stop loss...), the book type the order is sent with.</summary>
     Friend ReadOnly Property cmbOrderType As GUI.cmpCombobox
         Get
-            Return cmbOrderType_Control
+            Return cboBookType
         End Get
     End Property
 
-    Friend Sub cmbOrderType_SelectedIndexChanged(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
+    ''' <summary>
+    ''' The order type decides the boxes open to the user: a market order has no price, a stop
+    ''' loss order (SL, SLM) takes a trigger price and a stop loss market order no price.
+    ''' </summary>
+    Friend Sub cmbOrderType_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
+        Dim lstrType As String = cmbOrderType.Text
+        Dim lblnPrice As Boolean = lstrType <> ORDER_TYPE_MKT AndAlso lstrType <> ORDER_TYPE_SLM
+        Dim lblnTrigger As Boolean = lstrType = ORDER_TYPE_SL OrElse lstrType = ORDER_TYPE_SLM
+        If Not lblnPrice Then PRC.Text = EMPTY_STRING
+        If Not lblnTrigger Then TRIGVAL.Text = EMPTY_STRING
+        PRC.Enabled = lblnPrice AndAlso QTY.Enabled
+        TRIGVAL.Enabled = lblnTrigger AndAlso QTY.Enabled
     End Sub
 
     Friend ReadOnly Property cmbOrdType As GUI.cmpCombobox
@@ -134,11 +195,10 @@ Partial Class BuySellCashControl
         End Get
     End Property
 
-    Friend ReadOnly cmbProductType_Control As New GUI.cmpCombobox
-
+    ''' <summary>The product of the order.</summary>
     Friend ReadOnly Property cmbProductType As GUI.cmpCombobox
         Get
-            Return cmbProductType_Control
+            Return cboProdType
         End Get
     End Property
 
@@ -187,20 +247,39 @@ Partial Class BuySellCashControl
         End Get
     End Property
 
+    ''' <summary>The order went: its window shows the message (the order number) on the main window.</summary>
     Friend Sub cmpButton_Enter(ByVal pstrMessage As String, ByVal pstrBuySellIndicator As String)
+        RaiseEvent ForceFullOrderSent(pstrMessage, pstrBuySellIndicator)
     End Sub
 
     Friend Const COMMON_FE_ASPX As String = "COMMON_FE_ASPX"
 
     Friend COMPANY As String = String.Empty
 
-    Friend WithEvents CompName As New GUI.cmpTextbox
+    ''' <summary>The scrip the user types in, upper case.</summary>
+    Friend ReadOnly Property CompName As GUI.cmpTextbox
+        Get
+            Return txtScripCode
+        End Get
+    End Property
 
     Friend Event ControlsDecisionTaken(ByVal blnEnabledFlag As Boolean)
 
     Friend CP_CODE_AREA As String = String.Empty
 
-    Friend Sub CreateModifyOrderControlsSettings(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
+    ''' <summary>
+    ''' Sets the row up for a new order (the default exchange when the order has none) or for the
+    ''' change of one, showing the order's values; pblnKeepPriceAndQuantity keeps what the user
+    ''' typed in the quantity and price.
+    ''' </summary>
+    Friend Sub CreateModifyOrderControlsSettings(ByVal pblnNewOrder As Boolean, ByVal pblnKeepPriceAndQuantity As Boolean)
+        Dim lstrVolume As String = QTY.Text, lstrPrice As String = PRC.Text
+        InitialiseControls(pblnNewOrder)
+        If pblnKeepPriceAndQuantity Then
+            QTY.Text = lstrVolume
+            PRC.Text = lstrPrice
+        End If
+        SetBuySellIndicator(m_objCashOrderEntry.BuySellIndicator)
     End Sub
 
     Friend Const CreateOrderWithVariableQuantity As String = "CreateOrderWithVariableQuantity"
@@ -222,7 +301,14 @@ Partial Class BuySellCashControl
 
     Friend Const EMPTY_DATESTRING As String = ""
 
-    Friend Sub EnableTextBoxes(Optional ByVal p1 As Object = Nothing)
+    ''' <summary>Opens or locks the boxes of the order while it waits for its confirmation.</summary>
+    Friend Sub EnableTextBoxes(ByVal pblnEnabled As Boolean)
+        QTY.Enabled = pblnEnabled
+        PRC.Enabled = pblnEnabled
+        TRIGVAL.Enabled = pblnEnabled
+        txtDisclosedQuantity.Enabled = pblnEnabled
+        cmbOrderType.Enabled = pblnEnabled
+        If pblnEnabled Then cmbOrderType_SelectedIndexChanged(Nothing, Nothing)
     End Sub
 
     ''' <summary>The exchange and market tables of the user.</summary>
@@ -234,7 +320,30 @@ Partial Class BuySellCashControl
 
     Friend ExchangeManager As Object
 
+    ''' <summary>
+    ''' Takes what the user entered into the order: exchange and scrip (not for a change of an order),
+    ''' quantity, price (none for a market order), trigger price, disclosed quantity, order type,
+    ''' validity, pro or client, the client's back-office id.
+    ''' </summary>
     Friend Sub FillOrder()
+        With m_objCashOrderEntry
+            If .Mode <> EnumOrderMode.Modify Then
+                .Exchange = cmbExchange.Text
+                If CompName.Text.Trim.Length > 0 AndAlso (.SecurityInfo Is Nothing OrElse .SecurityInfo.Symbol <> CompName.Text.Trim) Then
+                    .Symbol = CompName.Text
+                    .Token = 0
+                    .SecurityInfo = Nothing
+                End If
+            End If
+            .Volume = QTY.Text
+            .Price = If(PRC.Enabled, PRC.Text, String.Empty)
+            .TriggerPrice = If(TRIGVAL.Enabled, TRIGVAL.Text, String.Empty)
+            .DisclosedVolume = txtDisclosedQuantity.Text
+            If cmbOrderType.Text.Length > 0 Then .BookType = cmbOrderType.Text
+            .OrderRetentionStatus = cmbRetention.Text
+            .ProClientIndicator = cmbProClient.Text = PRO
+            .BackOfficeId = cmbBackOffice.SubUserBackOfficeId
+        End With
     End Sub
 
     Friend Sub ForceCloseScriptFormInTabbedFormMode(Optional ByVal p1 As Object = Nothing)
@@ -266,9 +375,9 @@ Partial Class BuySellCashControl
     Friend NotInheritable Class GetErrorCode
         Public Const GET_CLN_ID_RJCTNS As String = "GET_CLN_ID_RJCTNS"
         Public Const GET_ERR_CHNG_LMT_ID As String = "GET_ERR_CHNG_LMT_ID"
-        Public Const GET_ERR_DEFAULT_PRICE As String = "GET_ERR_DEFAULT_PRICE"
+        Public Const GET_ERR_DEFAULT_PRICE As String = ""
         Public Const GET_ERR_DLR As String = "GET_ERR_DLR"
-        Public Const GET_ERR_EMPTY_STRING As String = "GET_ERR_EMPTY_STRING"
+        Public Const GET_ERR_EMPTY_STRING As String = ""
         Public Const GET_ERR_FRM_SHW_ERR As String = "GET_ERR_FRM_SHW_ERR"
         Public Const GET_ERR_NO_MDFCT_ORDR As String = "GET_ERR_NO_MDFCT_ORDR"
         Public Const GET_ERR_SRVLN_ORDR As String = "GET_ERR_SRVLN_ORDR"
@@ -314,7 +423,12 @@ Partial Class BuySellCashControl
         End Get
     End Property
 
-    Friend GLOBAL_BUSINESS_LOGIC As Object
+    ''' <summary>The session's business logic, which the program holds in gobjBusinessLogic.</summary>
+    Friend ReadOnly Property GLOBAL_BUSINESS_LOGIC As Utilities.BusinessLogic
+        Get
+            Return gobjBusinessLogic
+        End Get
+    End Property
 
     Friend ReadOnly Property grpbxBackOfficeID As LoginBackOfficeIdControl.BackOffice
         Get
@@ -322,10 +436,36 @@ Partial Class BuySellCashControl
         End Get
     End Property
 
-    Friend Sub InitialiseFromOrderInfo(Optional ByVal p1 As Object = Nothing)
+    ''' <summary>
+    ''' Shows the order in the row: its scrip (when it is one of the masters), quantity, price,
+    ''' trigger price, disclosed quantity, validity and client; a new order offers the client of the
+    ''' last order when that is to be retained.
+    ''' </summary>
+    Friend Sub InitialiseFromOrderInfo(ByVal pblnNeedPersistentStuff As Boolean)
+        With m_objCashOrderEntry
+            If .Token > 0 AndAlso .SecurityInfo Is Nothing Then .SetScriptInfoDetails()
+            CompName.Text = If(.SecurityInfo IsNot Nothing, .SecurityInfo.Symbol, EMPTY_STRING)
+            QTY.Text = .Volume
+            PRC.Text = .Price
+            TRIGVAL.Text = .TriggerPrice
+            txtDisclosedQuantity.Text = .DisclosedVolume
+            If .OrderRetentionStatus.Length > 0 Then cmbRetention.Text = .OrderRetentionStatus
+            If .BackOfficeId.Length > 0 Then
+                cmbBackOffice.SetBackOfficeText = .BackOfficeId
+            ElseIf pblnNeedPersistentStuff AndAlso BuySellControl.RETAIN_CLIENT AndAlso Not String.IsNullOrEmpty(BACKOFFICE_ID_OF_PREVIOUS_ORDER) Then
+                cmbBackOffice.SetBackOfficeText = BACKOFFICE_ID_OF_PREVIOUS_ORDER
+            End If
+        End With
     End Sub
 
-    Friend Sub InitialiseOrderType(Optional ByVal p1 As Object = Nothing)
+    ''' <summary>
+    ''' Lists the order types (limit, market, stop loss, stop loss market) and selects the one of the
+    ''' order; the normal book is a limit order.
+    ''' </summary>
+    Friend Sub InitialiseOrderType(ByVal pstrBookType As String)
+        cmbOrderType.Items.Clear()
+        cmbOrderType.Items.AddRange(New Object() {ORDER_TYPE_LIMIT, ORDER_TYPE_MKT, ORDER_TYPE_SL, ORDER_TYPE_SLM})
+        cmbOrderType.Text = If(cmbOrderType.Items.Contains(pstrBookType), pstrBookType, ORDER_TYPE_LIMIT)
     End Sub
 
     Friend Sub InitialisePreferenceSettings()
@@ -340,7 +480,12 @@ Partial Class BuySellCashControl
 
     Friend IsIVRSLogin As Boolean
 
-    Friend Const IVRS As String = "IVRS"
+    ''' <summary>Whether the user logged in through the IVRS (an index client), as the back-office box holds it.</summary>
+    Friend ReadOnly Property IVRS As Boolean
+        Get
+            Return LoginBackOfficeIdControl.BackOffice.IVRS_Configured
+        End Get
+    End Property
 
     Friend WithEvents lblDMA As New GUI.cmpLabel
 
@@ -354,7 +499,12 @@ Partial Class BuySellCashControl
 
     Friend m_blnIsNeedToClearValues As Boolean
 
-    Friend m_blnShowOrderDetails As Boolean
+    ''' <summary>Whether the order details window opens on the order for confirmation (the user setting).</summary>
+    Friend ReadOnly Property m_blnShowOrderDetails As Boolean
+        Get
+            Return gblnShowOrderDetails
+        End Get
+    End Property
 
     ''' <summary>
     ''' The order details window that the panel opens after an order goes (m_objOrderDetails is the
@@ -443,19 +593,45 @@ Partial Class BuySellCashControl
 
     Friend Event OrderDecisionTaken(ByVal blnEnabledFlag As Boolean)
 
-    Friend Const OrderEntry_UsingTreeDropDown As String = "OrderEntry_UsingTreeDropDown"
+    ''' <summary>Whether the exchange is chosen from the scrip tree rather than in the row; no setting of the program sets it.</summary>
+    Friend OrderEntry_UsingTreeDropDown As Boolean
 
-    Friend OrderPrefForDropDown As New ArrayList
+    ''' <summary>The order preferences of each scrip, by the scrip name of their slot ORDER_PREF_ARRAY_SCRIP_NAME.</summary>
+    Friend OrderPrefForDropDown As New Hashtable
 
-    Friend OrderPrefVoiceRecoSetting As Object() = New Object(99) {}
+    ''' <summary>
+    ''' The user's order settings of an exchange, market and side (key exchange|market|side), read from
+    ''' the user's settings database the first time they are asked for and kept with the others in
+    ''' UserSettings.hmOrderSettings.
+    ''' </summary>
+    Friend ReadOnly Property OrderPrefVoiceRecoSetting(ByVal pstrKey As String) As String()
+        Get
+            If Not UserSettings.hmOrderSettings.ContainsKey(pstrKey) Then
+                Dim larrSettings As String() = Enumerable.Repeat(String.Empty, 31).ToArray()
+                If gobjSQLLiteUserScreenFieldsCon IsNot Nothing Then UserSettings.GetOrderSettingsFromKey(gobjSQLLiteUserScreenFieldsCon, pstrKey, larrSettings)
+                UserSettings.hmOrderSettings(pstrKey) = larrSettings
+            End If
+            Return CType(UserSettings.hmOrderSettings(pstrKey), String())
+        End Get
+    End Property
 
-    Friend WithEvents PRC As New GUI.cmpTextbox
+    ''' <summary>The price box.</summary>
+    Friend ReadOnly Property PRC As GUI.cmpTextbox
+        Get
+            Return txtPrice
+        End Get
+    End Property
 
     Friend PRICE As String = String.Empty
 
     Friend Const ProBackOfficeId As String = "ProBackOfficeId"
 
-    Friend WithEvents QTY As New GUI.cmpTextbox
+    ''' <summary>The quantity box.</summary>
+    Friend ReadOnly Property QTY As GUI.cmpTextbox
+        Get
+            Return txtVolume
+        End Get
+    End Property
 
     Friend Sub RefreshOrderControls()
     End Sub
@@ -493,7 +669,8 @@ Partial Class BuySellCashControl
     Friend Sub SetUserValidityInModifyState()
     End Sub
 
-    Friend Const ShowCreateAlert As String = "ShowCreateAlert"
+    ''' <summary>Whether the row creates an alert rather than an order; no setting of the program sets it.</summary>
+    Friend ShowCreateAlert As Boolean
 
     Friend strNULL As String = String.Empty
 
@@ -516,7 +693,12 @@ Partial Class BuySellCashControl
         Public Const Volume As String = "Volume"
     End Class
 
-    Friend WithEvents TRIGVAL As New GUI.cmpTextbox
+    ''' <summary>The trigger price box of a stop loss order.</summary>
+    Friend ReadOnly Property TRIGVAL As GUI.cmpTextbox
+        Get
+            Return StopLossTrigger
+        End Get
+    End Property
 
     Friend ReadOnly Property txtBackOffice As LoginBackOfficeIdControl.BackOffice
         Get
@@ -598,15 +780,20 @@ Partial Class BuySellCashControl
 
     Friend WithEvents ucSearch As New LoginBackOfficeIdControl.BackOffice
 
+    ''' <summary>
+    ''' Slots of an order settings row (OrderPrefSettings) in the order of the settings' columns as
+    ''' the settings list shows them: the key (1), account prefix (22), retain the last client (23)
+    ''' and its value (24), client id (25), pro or client (26).
+    ''' </summary>
     Friend NotInheritable Class UserBuySellSettings
-        Public Const BO_ENTITLED As String = "BO_ENTITLED"
-        Public Const ORDER_PREF_ARRAY_SCRIP_NAME As String = "ORDER_PREF_ARRAY_SCRIP_NAME"
-        Public Const PREF_ACCOUNT As String = "PREF_ACCOUNT"
-        Public Const PREF_BUY_SELL_SPORT As String = "PREF_BUY_SELL_SPORT"
-        Public Const PREF_DEFAULT_ACCOUNT As String = "PREF_DEFAULT_ACCOUNT"
-        Public Const PREF_NOD As String = "PREF_NOD"
-        Public Const REMEMBER_LAST_BO_DTLS As String = "REMEMBER_LAST_BO_DTLS"
-        Public Const REMEMBER_LAST_ORDER_DTLS As String = "REMEMBER_LAST_ORDER_DTLS"
+        Public Const BO_ENTITLED As Integer = 25
+        Public Const PREF_BUY_SELL_SPORT As Integer = 26
+        Public Const ORDER_PREF_ARRAY_SCRIP_NAME As Integer = General.OrdSettingParamsCode.DESC
+        Public Const PREF_ACCOUNT As Integer = 22
+        Public Const PREF_DEFAULT_ACCOUNT As Integer = 25
+        Public Const PREF_NOD As Integer = 24
+        Public Const REMEMBER_LAST_BO_DTLS As Integer = 23
+        Public Const REMEMBER_LAST_ORDER_DTLS As Integer = 23
     End Class
 
     Friend NotInheritable Class UserInterfaceString
@@ -616,7 +803,7 @@ Partial Class BuySellCashControl
     Friend Sub ValidateModifyOrder()
     End Sub
 
-    Friend Const VERTICAL_BAR As String = "VERTICAL_BAR"
+    Friend Const VERTICAL_BAR As String = Constants.Delimiter.PIPE_CHAR
 
     Friend Const VS_FORM_HOST_ABC As String = "VS_FORM_HOST_ABC"
 

@@ -102,6 +102,7 @@ Partial Public Class BuySellCashControl
 
     Public Sub New()
         InitializeComponent()
+        JoinDesignerControls()
     End Sub
 
     ''' <summary>

@@ -38,8 +38,6 @@ Namespace OrderEntry
         Public Property BusinessLogic As Utilities.BusinessLogic
         Public Property OrderEntryState As Integer = ORDER_ENTRY_STATE.ValidationRequired
         Public Property IsConfirmed As Boolean
-        ''' <summary>What the order's details are opened for: entry, modification, cancellation.</summary>
-        Public Property Mode As Enums.EnumDetailsMode
 
         Public Sub New()
         End Sub

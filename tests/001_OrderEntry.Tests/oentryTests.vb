@@ -1,0 +1,138 @@
+Imports System.Windows.Forms
+Imports Xunit
+
+''' <summary>
+''' The order entry jobs of the main window, each from the handler its menu item calls, against the
+''' stand-in trading server: the user fills the order window and presses its order button; the order
+''' goes to the server, and the message the window shows is read.
+''' </summary>
+Public Class oentryTests
+
+    ''' <summary>
+    ''' Plays the user one step a tick (a step returns False to be called again); a message box that
+    ''' opens meanwhile is read and closed with its first button first.
+    ''' </summary>
+    Private NotInheritable Class User
+        Public ReadOnly Messages As New List(Of String)
+        Public ReadOnly Steps As New List(Of Func(Of frmMDI, Boolean))
+        Private mintStep As Integer
+
+        Public Function Tick(ByVal pobjMain As frmMDI, ByVal pobjTexts As List(Of String)) As Boolean
+            Dim lobjBox As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.Modal)
+            If lobjBox IsNot Nothing Then
+                Messages.Add(String.Join(" ", ProgramRun.Texts(lobjBox)))
+                ProgramRun.Buttons(lobjBox).First().PerformClick()
+                Return False
+            End If
+            If mintStep < Steps.Count AndAlso Steps(mintStep)(pobjMain) Then mintStep += 1
+            Return mintStep >= Steps.Count
+        End Function
+
+        ''' <summary>Waits until the window shows its n-th message.</summary>
+        Public Function Shown(ByVal pintCount As Integer) As Func(Of frmMDI, Boolean)
+            Return Function(m) Messages.Count >= pintCount
+        End Function
+    End Class
+
+    ''' <summary>Calls the main window's handler of a menu item, as the ribbon does.</summary>
+    Private Shared Function Menu(ByVal pstrHandler As String) As Func(Of frmMDI, Boolean)
+        Return Function(m)
+                   GetType(frmMDI).GetMethod(pstrHandler, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public, Nothing, Type.EmptyTypes, Nothing).Invoke(m, Nothing)
+                   Return True
+               End Function
+    End Function
+
+    ''' <summary>The cash order row of the open order window.</summary>
+    Private Shared Function CashRow() As OrderEntry.BuySellCashControl
+        Dim lobjWindow As frmFloatingOrder = Application.OpenForms.OfType(Of frmFloatingOrder)().FirstOrDefault(Function(f) f.Visible)
+        If lobjWindow Is Nothing Then Return Nothing
+        Return lobjWindow.ctlBuySellControl.Controls.OfType(Of OrderEntry.BuySellCashControl)().FirstOrDefault(Function(c) c.Visible)
+    End Function
+
+    ''' <summary>
+    ''' Types a cash order into the row (exchange, scrip, quantity, price, order type, client) and
+    ''' presses its order button.
+    ''' </summary>
+    Private Shared Function CashOrder(ByVal pstrScrip As String, ByVal pstrQuantity As String, ByVal pstrPrice As String,
+                                      Optional ByVal pstrType As String = Constants.General.ORDER_TYPE_LIMIT, Optional ByVal pstrTrigger As String = "",
+                                      Optional ByVal pstrDisclosed As String = "") As Func(Of frmMDI, Boolean)
+        Return Function(m)
+                   Dim lobjRow As OrderEntry.BuySellCashControl = CashRow()
+                   If lobjRow Is Nothing Then Return False
+                   lobjRow.cmbExchange.Text = Constants.General.EX_NSE
+                   lobjRow.cmbOrderType.SelectedItem = pstrType
+                   lobjRow.CompName.Text = pstrScrip
+                   lobjRow.QTY.Text = pstrQuantity
+                   lobjRow.PRC.Text = pstrPrice
+                   lobjRow.TRIGVAL.Text = pstrTrigger
+                   lobjRow.txtDisclosedQuantity.Text = pstrDisclosed
+                   lobjRow.txtBackOffice.SetTxtBackOfficeId = "DEMO"
+                   lobjRow.BeginInvoke(New System.Action(AddressOf lobjRow.btnSaveOrder.PerformClick))
+                   Return True
+               End Function
+    End Function
+
+    ''' <summary>
+    ''' Runs the program with the user; the order windows, which only hide when closed, go with the
+    ''' run.
+    ''' </summary>
+    Private Shared Function Run(ByVal pobjUser As User) As List(Of String)
+        Using New ProgramRun.StandInSetup()
+            ProgramRun.LogIn("DEMO", "demo123", False, AddressOf pobjUser.Tick)
+        End Using
+        For Each lobjWindow As frmFloatingOrder In Application.OpenForms.OfType(Of frmFloatingOrder)().ToList()
+            lobjWindow.Dispose()
+        Next
+        Return pobjUser.Messages
+    End Function
+
+    ' Buy (the menu's cash buy): an order for one scrip, then for another in the same row; the
+    ' server takes each and the window shows the order number it gave, one after the other.
+    <Fact>
+    Public Sub ABuyOrderForTwoScripsIsAcceptedWithTheServersOrderNumbers()
+        Dim lobjUser As New User()
+        lobjUser.Steps.AddRange({Menu("mntBuy_Click"), CashOrder("ACME", "10", "101.5"), lobjUser.Shown(1), CashOrder("ZENITH", "5", "20"), lobjUser.Shown(2)})
+        Dim lobjMessages As List(Of String) = Run(lobjUser)
+        Assert.Equal(2, lobjMessages.Count)
+        Assert.Contains(Constants.General.BUY & " 10 @ 101.5 : 1001", lobjMessages(0))
+        Assert.Contains(Constants.General.BUY & " 5 @ 20 : 1002", lobjMessages(1))
+    End Sub
+
+    ' A zero quantity is caught by the row's own check: nothing goes to the server, whose first
+    ' order number goes to the order sent next.
+    <Fact>
+    Public Sub AZeroQuantityIsRefusedByTheFormsOwnCheck()
+        Dim lobjUser As New User()
+        lobjUser.Steps.AddRange({Menu("mntBuy_Click"), CashOrder("ACME", "0", "100"), lobjUser.Shown(1), CashOrder("ACME", "10", "100"), lobjUser.Shown(2)})
+        Dim lobjMessages As List(Of String) = Run(lobjUser)
+        Assert.Contains(Constants.General.QUANTITY_ZERO_MSG, lobjMessages(0))
+        Assert.Contains(": 1001", lobjMessages(1))
+    End Sub
+
+    ' The row's rules on what it sends: a disclosed quantity above the quantity is refused by the
+    ' row itself; a market order goes without the price typed before the type was chosen.
+    <Fact>
+    Public Sub TheRowRefusesADisclosedQuantityAboveTheQuantityAndSendsAMarketOrderWithoutPrice()
+        Dim lobjUser As New User()
+        lobjUser.Steps.AddRange({Menu("mntBuy_Click"), CashOrder("ACME", "10", "100", pstrDisclosed:="20"), lobjUser.Shown(1),
+                                 CashOrder("ACME", "10", "100", Constants.General.ORDER_TYPE_MKT), lobjUser.Shown(2)})
+        Dim lobjMessages As List(Of String) = Run(lobjUser)
+        Assert.Contains(Constants.General.QUANTITY_GREATER_MSG, lobjMessages(0))
+        Assert.Contains(Constants.General.BUY & " 10 @  : 1001", lobjMessages(1))
+    End Sub
+
+    ' What the row lets through and the server refuses comes back with the server's reason, which
+    ' the row shows: a limit order without a price, a buy stop loss triggered above its price.
+    <Fact>
+    Public Sub TheServersRefusalOfALimitOrderWithoutPriceOrAWrongTriggerIsShown()
+        Dim lobjUser As New User()
+        lobjUser.Steps.AddRange({Menu("mntBuy_Click"), CashOrder("ACME", "10", ""), lobjUser.Shown(1),
+                                 CashOrder("ACME", "10", "100", Constants.General.ORDER_TYPE_SL, "105"), lobjUser.Shown(2),
+                                 CashOrder("ACME", "10", "100", Constants.General.ORDER_TYPE_SL, "95"), lobjUser.Shown(3)})
+        Dim lobjMessages As List(Of String) = Run(lobjUser)
+        Assert.Contains("A limit order needs a price", lobjMessages(0))
+        Assert.Contains("must not be above its price", lobjMessages(1))
+        Assert.Contains(Constants.General.BUY & " 10 @ 100 : 1001", lobjMessages(2))
+    End Sub
+
+End Class

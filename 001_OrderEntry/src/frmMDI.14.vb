@@ -194,7 +194,7 @@ Partial Public Class frmMDI
 
                 Select Case pobjMessageArrivedEventArgs.MessageCode
 
-                    Case MessageIdentifiers.MESSAGE_OPEN_INTEREST_TEXT
+                    Case MessageIdentifiers.MESSAGE_MARKET_WATCH_TEXT, MessageIdentifiers.MESSAGE_OPEN_INTEREST_TEXT
 
                         Dim lstr61Msg As String
                         Dim lstrBroadcastMsg As String = pobjMessageArrivedEventArgs.MessageString
@@ -217,6 +217,7 @@ Partial Public Class frmMDI
                         strScripKey.Append(lobjRecordHelper.getField(0, 4)).Append(ExWm_Seperator)
                         strScripKey.Append(lobjRecordHelper.getField(0, 2)).Append(ExWm_Seperator)
                         strScripKey.Append(lobjRecordHelper.getField(0, 3))
+                        If pobjMessageArrivedEventArgs.MessageCode = MessageIdentifiers.MESSAGE_MARKET_WATCH_TEXT Then UpdateMarketWatches(lstr61Msg)
 
 
                         If pobjMessageArrivedEventArgs.MessageCode = MessageIdentifiers.MESSAGE_OPEN_INTEREST_TEXT Then

@@ -27,7 +27,19 @@ Partial Class frmMultiLegMW_1
     Friend Sub CloseWindow(Optional ByVal p1 As Object = Nothing)
     End Sub
 
-    Friend Shared clsOrderBook As Object
+    ''' <summary>The intervals of the window class's shared timers: the program's refresh interval.</summary>
+    Friend NotInheritable Class clsOrderBook
+        Public Shared ReadOnly Property iREFRESH_TIME_CONSTANT As Integer
+            Get
+                Return Math.Max(큕.Globals.gintRefreshInterval, 100)
+            End Get
+        End Property
+        Public Shared ReadOnly Property iAUTO_REFRESH_GREEK_MILLISECOND As Integer
+            Get
+                Return iREFRESH_TIME_CONSTANT
+            End Get
+        End Property
+    End Class
 
     Friend WithEvents cmautoHide As New GUI.cmpCheckbox
 
@@ -37,11 +49,12 @@ Partial Class frmMultiLegMW_1
 
     Friend Const CMMarketSegment As String = "CMMarketSegment"
 
-    Friend Const COLUMN_HEADER_BLUE As String = "COLUMN_HEADER_BLUE"
+    ''' <summary>The grid's header colour: the grid's own default (DimGray).</summary>
+    Friend Const COLUMN_HEADER_BLUE As Integer = 105
 
-    Friend Const COLUMN_HEADER_GREEN As String = "COLUMN_HEADER_GREEN"
+    Friend Const COLUMN_HEADER_GREEN As Integer = 105
 
-    Friend Const COLUMN_HEADER_RED As String = "COLUMN_HEADER_RED"
+    Friend Const COLUMN_HEADER_RED As Integer = 105
 
     Friend NotInheritable Class ConfigSettingVariables
         Public Const CallSnapShortOnly As String = "CallSnapShortOnly"
@@ -62,11 +75,12 @@ Partial Class frmMultiLegMW_1
 
     Friend Const CONST_BLANK As String = ""
 
-    Friend Const CONST_BOADCAST_MARKETWATCH_CLOSE As String = "CONST_BOADCAST_MARKETWATCH_CLOSE"
+    ''' <summary>The feed's messages that open and close a watch's scrips (as the main module's GetOpenMWMessage writes them), and their field separator.</summary>
+    Friend Const CONST_BOADCAST_MARKETWATCH_CLOSE As String = "CLOSE"
 
     Friend Const CONST_BOADCAST_MARKETWATCH_CLOSE_CHANGE As String = "CONST_BOADCAST_MARKETWATCH_CLOSE_CHANGE"
 
-    Friend Const CONST_BOADCAST_MARKETWATCH_OPEN As String = "CONST_BOADCAST_MARKETWATCH_OPEN"
+    Friend Const CONST_BOADCAST_MARKETWATCH_OPEN As String = "OPEN"
 
     Friend Const CONST_COMMENT12 As String = "CONST_COMMENT12"
 
@@ -86,7 +100,7 @@ Partial Class frmMultiLegMW_1
 
     Friend Const CONST_MSG_NUM_SCRIP_LIMITATION_BEGINS As String = "CONST_MSG_NUM_SCRIP_LIMITATION_BEGINS"
 
-    Friend Const CONST_PARAMETER_DELIMETER As String = "CONST_PARAMETER_DELIMETER"
+    Friend Shared ReadOnly CONST_PARAMETER_DELIMETER As String = Constants.StockConstants.COLUMNSEPARATOR
 
     Friend Const CONST_ROW_SEPRATOR As String = "CONST_ROW_SEPRATOR"
 
@@ -314,7 +328,12 @@ Partial Class frmMultiLegMW_1
 
     Friend gobjColScriptRef As New Dictionary(Of String, Object)
 
-    Friend gobjConnParams As Object
+    ''' <summary>The session's connection parameters (login key, thick-client pair).</summary>
+    Friend ReadOnly Property gobjConnParams As Utilities.UtilitiesHelper.UtilityConnParameters
+        Get
+            Return modMDI.gobjUtilityConnParameters
+        End Get
+    End Property
 
     Friend gobjDBI As Object
 
@@ -331,7 +350,12 @@ Partial Class frmMultiLegMW_1
 
     Friend gobjLoginDetails As Object
 
-    Friend gobjPrefs As Object
+    ''' <summary>The signed-in user.</summary>
+    Friend ReadOnly Property gobjPrefs As Utilities.UtilitiesHelper.UtilityLoginDetails
+        Get
+            Return modMDI.gobjUtilityLoginDetails
+        End Get
+    End Property
 
     Friend gobjScriptsCollection As Object
 
@@ -717,7 +741,9 @@ Partial Class frmMultiLegMW_1
 
     Friend Const SELL_QUICK_ORDER_COL_CAPTION As String = "SELL_QUICK_ORDER_COL_CAPTION"
 
-    Friend Sub SendBroadCast(Optional ByVal p1 As Object = Nothing)
+    ''' <summary>A message to the broadcast feed, over HTTP or the socket as the program's settings choose.</summary>
+    Friend Sub SendBroadCast(ByVal pstrMessage As String)
+        큕.Globals.OnSendOpenCloseMessageToServer(pstrMessage)
     End Sub
 
     Friend Function SendHTTPRequestCommand(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing, Optional ByVal p4 As Object = Nothing, Optional ByVal p5 As Object = Nothing, Optional ByVal p6 As Object = Nothing, Optional ByVal p7 As Object = Nothing) As Object
@@ -739,9 +765,14 @@ Partial Class frmMultiLegMW_1
 
     Friend Const SET_COLUMNS_MSG_NAME As String = "SET_COLUMNS_MSG_NAME"
 
-    Friend Function SetMessage(Optional ByVal p1 As Object = Nothing) As Object
-        Return Nothing
-    End Function
+    ''' <summary>
+    ''' The watch's reply (its columns, scrips and rows) fills the grid through 027's helper, which
+    ''' asks the program's request object for the new rows' subscriptions.
+    ''' </summary>
+    Friend Sub SetMessage(ByVal pstrMessage As String)
+        mMarketWatchHelper = New MultiLegMW.MarketWatchHelper(pstrMessage, ctlMarketWatch)
+        mMarketWatchHelper.GetDataFromServer = gobjGetDataForStocks
+    End Sub
 
     Friend SFE As Object
 

@@ -649,8 +649,9 @@ Partial Module modMDI
             If lobjHTTPResponseDelegate IsNot Nothing Then
                 AddHandler objHTTPHelper.OnHTTPResponseCompleted, lobjHTTPResponseDelegate
                 objHTTPHelper.sendThread()
+            Else
+                objHTTPHelper.send()
             End If
-            objHTTPHelper.send()
         Catch ex As Exception
             ' Failures are only logged, and the caller gets no signal that the message was not
             ' sent.

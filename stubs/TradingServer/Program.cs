@@ -208,8 +208,8 @@ namespace TradingServer
             // - | MTM admin | exchange^category^market | dealer certificates.
             records.Add(string.Join("|", session.UserId, session.Key, loginId, "", loginId, UserBean.USER_TYPE_NORMAL, "0",
                 "False", "False", "False", "False", loginId, "False", "0", "0", "N", "1^1^1", ""));
-            records.Add("0");   // market watches saved for the user: none yet
-            records.Add("0");   // default market watch
+            records.Add(SavedWatchesRecord(session));   // market watches saved for the user
+            records.Add(DefaultWatchRecord(session));   // default market watch
             records.Add("N");   // no sub-users
             // Exchange, market and segment block: count | max exchange | max market | max segment,
             // one record per exchange, then the names by id.
@@ -381,9 +381,11 @@ namespace TradingServer
             }
         }
 
-        // A scrip key ends in "exchange^token" (or "expiry^exchange^token"); a bare token has no exchange.
+        // A scrip key ends in "exchange^token" (or "expiry^exchange^token"), or is a watch row's
+        // "token/exchange/market"; a bare token has no exchange.
         static string Scrip(string key)
         {
+            if (key.Contains("/")) return ExchangeId(key.Split('/')[1].Trim()) + "|" + key.Split('/')[0].Trim();
             var parts = key.Trim().Split('^');
             return ExchangeId(parts.Length > 1 ? parts[parts.Length - 2] : "") + "|" + parts[parts.Length - 1];
         }
@@ -401,13 +403,14 @@ namespace TradingServer
         // Message 61: code | time | exchange | market | token | nse token | zalvitro token | volume |
         // last | change sign | change | change % | last qty | last time | average | bid qty | bid |
         // total bid qty | ask qty | ask | total ask qty | close | open | high | low; prices in paise.
-        string Touchline(string exchange, string token)
+        // The market is the one given, else that of the scrip's orders.
+        string Touchline(string exchange, string token, string marketId = null)
         {
             var q = market.Quote(exchange, token);
             Func<decimal, string> paise = v => ((long)Math.Round(v * 100)).ToString();
             long now = (long)(DateTime.UtcNow - new DateTime(1970, 1, 1)).TotalSeconds;
             long traded = q.Volume > 0 ? (long)(q.LastTime.ToUniversalTime() - new DateTime(1970, 1, 1)).TotalSeconds : 0;
-            return string.Join("|", "61", now, exchange, q.Market ?? "", token, token, token, q.Volume, paise(q.Last), "+", "0", "0", q.LastQuantity, traded,
+            return string.Join("|", "61", now, exchange, marketId ?? q.Market ?? "", token, token, token, q.Volume, paise(q.Last), "+", "0", "0", q.LastQuantity, traded,
                 paise(q.Average), q.BidQuantity, paise(q.Bid), q.TotalBid, q.AskQuantity, paise(q.Ask), q.TotalAsk, "0", paise(q.Open), paise(q.High), paise(q.Low));
         }
     }

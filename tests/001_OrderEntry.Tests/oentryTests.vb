@@ -72,12 +72,54 @@ Public Class oentryTests
                End Function
     End Function
 
+    ''' <summary>The derivative order row of the open order window.</summary>
+    Private Shared Function FuturesRow() As OrderEntry.BuySellFuturesControl
+        Dim lobjWindow As frmFloatingOrder = Application.OpenForms.OfType(Of frmFloatingOrder)().FirstOrDefault(Function(f) f.Visible)
+        If lobjWindow Is Nothing Then Return Nothing
+        Return lobjWindow.ctlBuySellControl.Controls.OfType(Of OrderEntry.BuySellFuturesControl)().FirstOrDefault(Function(c) c.Visible)
+    End Function
+
+    ''' <summary>
+    ''' Picks a contract in the derivative row (instrument, symbol, expiry), types the quantity and
+    ''' price and the client, and presses its order button.
+    ''' </summary>
+    Private Shared Function FuturesOrder(ByVal pstrSymbol As String, ByVal pstrQuantity As String, ByVal pstrPrice As String) As Func(Of frmMDI, Boolean)
+        Return Function(m)
+                   Dim lobjRow As OrderEntry.BuySellFuturesControl = FuturesRow()
+                   If lobjRow Is Nothing Then Return False
+                   lobjRow.cbExchanges.Text = Constants.General.EX_NSE
+                   lobjRow.ContractControl.InstrumentName = "FUTSTK"
+                   lobjRow.ContractControl.Symbol = pstrSymbol
+                   lobjRow.ContractControl.ExpiryDate = lobjRow.ContractControl.ExpiryDates.FirstOrDefault()
+                   lobjRow.ContractControl.OptionType = "XX"
+                   lobjRow.txtVolume.Text = pstrQuantity
+                   lobjRow.txtPrice.Text = pstrPrice
+                   lobjRow.BackOffice.SetTxtBackOfficeId = "DEMO"
+                   lobjRow.BeginInvoke(New System.Action(AddressOf lobjRow.cmpBtnSubmitOrder.PerformClick))
+                   Return True
+               End Function
+    End Function
+
+    ''' <summary>A futures contract in the masters beside the program (token 35001, lot 50).</summary>
+    Private Shared Sub AddContract()
+        Dim lobjConnection As Finisar.SQLite.SQLiteConnection = Nothing
+        Utilities.LocalDbUtility.OpenDatabase(lobjConnection, Constants.General.DATABASE_MASTERS)
+        Using lobjCommand As Finisar.SQLite.SQLiteCommand = lobjConnection.CreateCommand()
+            lobjCommand.CommandText = "CREATE TABLE IF NOT EXISTS Contracts (NCNID INTEGER, NCNTOKEN INTEGER, NCNINSTRUMENTNAME TEXT, NCNSYMBOL TEXT, NCNEXPIRYDATE INTEGER, NCNSTRIKEPRICE INTEGER, NCNOPTIONTYPE TEXT, DisplayExpiryDate TEXT, NCNBoardLotQuantity INTEGER, NCNTickSize INTEGER, NCNName TEXT, NCNSequenceId INTEGER);" &
+                "DELETE FROM Contracts WHERE NCNTOKEN = 35001;" &
+                "INSERT INTO Contracts VALUES (35001, 35001, 'FUTSTK', 'ACME', 1451606400, -1, 'XX', '26Jan2027', 50, 5, 'ACME', 1)"
+            lobjCommand.ExecuteNonQuery()
+        End Using
+        lobjConnection.Close()
+    End Sub
+
     ''' <summary>
     ''' Runs the program with the user; the order windows, which only hide when closed, go with the
     ''' run.
     ''' </summary>
     Private Shared Function Run(ByVal pobjUser As User) As List(Of String)
         Using New ProgramRun.StandInSetup()
+            AddContract()
             ProgramRun.LogIn("DEMO", "demo123", False, AddressOf pobjUser.Tick)
         End Using
         For Each lobjWindow As frmFloatingOrder In Application.OpenForms.OfType(Of frmFloatingOrder)().ToList()
@@ -133,6 +175,16 @@ Public Class oentryTests
         Assert.Contains("A limit order needs a price", lobjMessages(0))
         Assert.Contains("must not be above its price", lobjMessages(1))
         Assert.Contains(Constants.General.BUY & " 10 @ 100 : 1001", lobjMessages(2))
+    End Sub
+
+    ' Buy F&O (the menu's derivative buy): a futures order for a contract of the masters goes with
+    ' its token and symbol and gets the server's order number.
+    <Fact>
+    Public Sub AFuturesBuyOrderIsAcceptedWithTheServersOrderNumber()
+        Dim lobjUser As New User()
+        lobjUser.Steps.AddRange({Menu("mntBuyFNO_Click"), FuturesOrder("ACME", "50", "1010"), lobjUser.Shown(1)})
+        Dim lobjMessages As List(Of String) = Run(lobjUser)
+        Assert.Contains(": 1001", lobjMessages(0))
     End Sub
 
 End Class

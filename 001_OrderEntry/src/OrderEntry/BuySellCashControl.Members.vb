@@ -599,19 +599,10 @@ Partial Class BuySellCashControl
     ''' <summary>The order preferences of each scrip, by the scrip name of their slot ORDER_PREF_ARRAY_SCRIP_NAME.</summary>
     Friend OrderPrefForDropDown As New Hashtable
 
-    ''' <summary>
-    ''' The user's order settings of an exchange, market and side (key exchange|market|side), read from
-    ''' the user's settings database the first time they are asked for and kept with the others in
-    ''' UserSettings.hmOrderSettings.
-    ''' </summary>
+    ''' <summary>The user's order settings of an exchange, market and side (key exchange|market|side).</summary>
     Friend ReadOnly Property OrderPrefVoiceRecoSetting(ByVal pstrKey As String) As String()
         Get
-            If Not UserSettings.hmOrderSettings.ContainsKey(pstrKey) Then
-                Dim larrSettings As String() = Enumerable.Repeat(String.Empty, 31).ToArray()
-                If gobjSQLLiteUserScreenFieldsCon IsNot Nothing Then UserSettings.GetOrderSettingsFromKey(gobjSQLLiteUserScreenFieldsCon, pstrKey, larrSettings)
-                UserSettings.hmOrderSettings(pstrKey) = larrSettings
-            End If
-            Return CType(UserSettings.hmOrderSettings(pstrKey), String())
+            Return BuySellControl.OrderSettings(pstrKey)
         End Get
     End Property
 

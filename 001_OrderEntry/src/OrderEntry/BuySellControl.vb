@@ -75,6 +75,20 @@ Namespace OrderEntry
             End Set
         End Property
 
+        ''' <summary>
+        ''' The user's order settings of an exchange, market and side (the rows' key), read from the
+        ''' user's settings database the first time they are asked for and kept with the others in
+        ''' UserSettings.hmOrderSettings.
+        ''' </summary>
+        Friend Shared Function OrderSettings(ByVal pstrKey As String) As String()
+            If Not UserSettings.hmOrderSettings.ContainsKey(pstrKey) Then
+                Dim larrSettings As String() = Enumerable.Repeat(String.Empty, 31).ToArray()
+                If gobjSQLLiteUserScreenFieldsCon IsNot Nothing Then UserSettings.GetOrderSettingsFromKey(gobjSQLLiteUserScreenFieldsCon, pstrKey, larrSettings)
+                UserSettings.hmOrderSettings(pstrKey) = larrSettings
+            End If
+            Return CType(UserSettings.hmOrderSettings(pstrKey), String())
+        End Function
+
         ''' <summary>The order rows, top to bottom.</summary>
         Private Function Rows() As List(Of Control)
             Return Controls.Cast(Of Control)().Where(Function(c) CStr(c.Tag) = BOLTPlusWS.HelperFunctions.strBuySellControl).OrderBy(Function(c) c.Top).ToList()

@@ -15,7 +15,7 @@ Partial Public Class BuySellFuturesControl
     ''' </summary>
     ''' <remarks></remarks>
     ''' 
-    Private m_objDataManager As Utilities.BusinessLogic
+    Private m_objDataManager As Utilities.BusinessLogic = gobjBusinessLogic
 
     ''' <summary>
     ''' Variable to store instance of Order Entry

@@ -21,7 +21,15 @@ Partial Public Class BuySellFuturesControl
     ''' It holds the reference oF the Business logic class
     ''' </summary>    
     Private oBusinessLogic As Utilities.BusinessLogic
-    Private oDerivativesOrderEntry As DerivativesOrderEntry
+    ''' <summary>The order of the row, which its other parts keep as m_objOrderEntry.</summary>
+    Private Property oDerivativesOrderEntry As DerivativesOrderEntry
+        Get
+            Return m_objOrderEntry
+        End Get
+        Set(ByVal value As DerivativesOrderEntry)
+            m_objOrderEntry = value
+        End Set
+    End Property
 #End Region
 
 #Region "Get Set Propert"

@@ -13,8 +13,16 @@ Partial Public Class BuySellFuturesControl
 
 
     Private blnIsSaveSuccess As Boolean
-    Private objBusinessLogic As Utilities.BusinessLogic
-    Private objOrderEntryObj As DerivativesOrderEntry
+    Private objBusinessLogic As Utilities.BusinessLogic = gobjBusinessLogic
+    ''' <summary>The order of the row, which its other parts keep as m_objOrderEntry.</summary>
+    Private Property objOrderEntryObj As DerivativesOrderEntry
+        Get
+            Return m_objOrderEntry
+        End Get
+        Set(ByVal value As DerivativesOrderEntry)
+            m_objOrderEntry = value
+        End Set
+    End Property
     Private arrCASHFuturesOptionControls() As Object
     Private objOrderEntryView As frmOrderDetails
 

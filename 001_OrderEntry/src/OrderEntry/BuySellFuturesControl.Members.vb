@@ -5,6 +5,47 @@ Namespace OrderEntry
 ''' </summary>
 Partial Class BuySellFuturesControl
 
+    ''' <summary>Lays the row out as its designer says and points the order code's names at its controls.</summary>
+    Public Sub New()
+        InitializeComponent()
+        JoinDesignerControls()
+    End Sub
+
+    ''' <summary>
+    ''' The designer makes the row's controls under other names than the order code reads them by:
+    ''' each name is pointed at its control by the role its Name tells, and the order button sends
+    ''' the order.
+    ''' </summary>
+    Private Sub JoinDesignerControls()
+        AddHandler cmbOrderType.SelectedIndexChanged, AddressOf OrderType_SelectedIndexChanged
+        AddHandler cbExchanges.SelectedIndexChanged, AddressOf Exchange_SelectedIndexChanged
+        AddHandler cmbMarket.SelectedIndexChanged, AddressOf Exchange_SelectedIndexChanged
+    End Sub
+
+    ''' <summary>The order button sends the order (a new one, or the change of one).</summary>
+    Private Sub SubmitOrder_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmpBtnSubmitOrder.Click, cmpBtnModify.Click
+        SaveOrder()
+    End Sub
+
+    ''' <summary>The contract selector lists the contracts of the exchange and market chosen.</summary>
+    Private Sub Exchange_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
+        ContractControl.SetExchangeMarket(CInt(Val(objEMS.GetExchangeId(cbExchanges.Text))), CInt(Val(objEMS.GetMarketId(cmbMarket.Text))))
+    End Sub
+
+    ''' <summary>
+    ''' The order type decides the boxes open to the user: a market order has no price, a stop loss
+    ''' order (SL, SLM) takes a trigger price and a stop loss market order no price.
+    ''' </summary>
+    Private Sub OrderType_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
+        Dim lstrType As String = cmbOrderType.Text
+        Dim lblnPrice As Boolean = lstrType <> Constants.General.ORDER_TYPE_MKT AndAlso lstrType <> Constants.General.ORDER_TYPE_SLM
+        Dim lblnTrigger As Boolean = lstrType = Constants.General.ORDER_TYPE_SL OrElse lstrType = Constants.General.ORDER_TYPE_SLM
+        If Not lblnPrice Then txtPrice.Text = EMPTY_STRING
+        If Not lblnTrigger Then txtTriggerPrice.Text = EMPTY_STRING
+        txtPrice.Enabled = lblnPrice AndAlso txtVolume.Enabled
+        txtTriggerPrice.Enabled = lblnTrigger AndAlso txtVolume.Enabled
+    End Sub
+
     Friend NotInheritable Class ApplicationStartup
         Public Const Current As String = "Current"
     End Class
@@ -61,7 +102,12 @@ Partial Class BuySellFuturesControl
     Friend Sub CancelOrder()
     End Sub
 
-    Friend WithEvents cbExchanges As New GUI.cmpCombobox
+    ''' <summary>The exchange of the order.</summary>
+    Friend ReadOnly Property cbExchanges As GUI.cmpCombobox
+        Get
+            Return cmbCDLocation
+        End Get
+    End Property
 
     Friend ReadOnly Property cboExchange As GUI.cmpCombobox
         Get
@@ -148,11 +194,21 @@ Partial Class BuySellFuturesControl
 
     Friend WithEvents cmbIsProFuturesOn As New GUI.cmpCombobox
 
-    Friend WithEvents cmbMarket As New GUI.cmpCombobox
+    ''' <summary>The market of the order (derivatives, currency, commodities).</summary>
+    Friend ReadOnly Property cmbMarket As GUI.cmpCombobox
+        Get
+            Return ExchageMarginGroup
+        End Get
+    End Property
 
     Friend WithEvents cmbMarketSegment As New GUI.cmpCombobox
 
-    Friend WithEvents cmbOrderType As New GUI.cmpCombobox
+    ''' <summary>The order type (limit, market, stop loss...).</summary>
+    Friend ReadOnly Property cmbOrderType As GUI.cmpCombobox
+        Get
+            Return cmbCDOrderType
+        End Get
+    End Property
 
     Friend WithEvents cmbParameterOrder As New GUI.cmpCombobox
 
@@ -160,9 +216,19 @@ Partial Class BuySellFuturesControl
 
     Friend WithEvents cmbPortfolio As New GUI.cmpCombobox
 
-    Friend WithEvents cmbPriceType As New GUI.cmpCombobox
+    ''' <summary>The order type, under the name the save reads it by.</summary>
+    Friend ReadOnly Property cmbPriceType As GUI.cmpCombobox
+        Get
+            Return cmbCDOrderType
+        End Get
+    End Property
 
-    Friend WithEvents cmbProClientIndicator As New GUI.cmpCombobox
+    ''' <summary>Pro or client.</summary>
+    Friend ReadOnly Property cmbProClientIndicator As GUI.cmpCombobox
+        Get
+            Return cmbCDProClient
+        End Get
+    End Property
 
     Friend WithEvents cmbProdType As New GUI.cmpCombobox
 
@@ -176,9 +242,19 @@ Partial Class BuySellFuturesControl
 
     Friend WithEvents cmbSqOff As New GUI.cmpCombobox
 
-    Friend WithEvents cmbSubUser As New LoginBackOfficeIdControl.BackOffice
+    ''' <summary>The client's back-office id.</summary>
+    Friend ReadOnly Property cmbSubUser As LoginBackOfficeIdControl.BackOffice
+        Get
+            Return BackOffice
+        End Get
+    End Property
 
-    Friend WithEvents cmbValidity As New GUI.cmpCombobox
+    ''' <summary>The validity of the order.</summary>
+    Friend ReadOnly Property cmbValidity As GUI.cmpCombobox
+        Get
+            Return cmbCDTimeCondition
+        End Get
+    End Property
 
     Friend WithEvents cmbValidityDate As New GUI.cmpCombobox
 
@@ -256,7 +332,12 @@ Partial Class BuySellFuturesControl
 
     Friend WithEvents dtpExpiryDate As New DateTimePicker
 
+    ''' <summary>Empties the quantity, price, trigger price and disclosed quantity for the next order.</summary>
     Friend Sub EmptyPriceQtyField()
+        txtVolume.Text = EMPTY_STRING
+        txtPrice.Text = EMPTY_STRING
+        txtTriggerPrice.Text = EMPTY_STRING
+        txtDisclosedVolume.Text = EMPTY_STRING
     End Sub
 
     Friend EMS As Object
@@ -266,10 +347,23 @@ Partial Class BuySellFuturesControl
     Friend Sub enableControls(Optional ByVal p1 As Object = Nothing)
     End Sub
 
-    Friend Sub EnableDisablePanel(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
+    ''' <summary>
+    ''' Opens the exchange, market and contract for a new order, or locks them for the change of one;
+    ''' the quantity and price stay open. pblnKeepPriceAndQuantity keeps what the user typed in them.
+    ''' </summary>
+    Friend Sub EnableDisablePanel(ByVal pblnEnable As Boolean, ByVal pblnKeepPriceAndQuantity As Boolean)
+        cbExchanges.Enabled = pblnEnable
+        cmbMarket.Enabled = pblnEnable
+        ContractControl.Enabled = pblnEnable
+        txtVolume.Enabled = True
+        cmpBtnSubmitOrder.Visible = pblnEnable
+        cmpBtnModify.Visible = Not pblnEnable
+        OrderType_SelectedIndexChanged(Nothing, Nothing)
     End Sub
 
-    Friend Sub EnableOrderTypeControls(Optional ByVal p1 As Object = Nothing)
+    ''' <summary>Opens or locks the order type.</summary>
+    Friend Sub EnableOrderTypeControls(ByVal pblnEnable As Boolean)
+        cmbOrderType.Enabled = pblnEnable
     End Sub
 
     Friend WithEvents Equity_tsDropDown As New GUI.cmpCombobox
@@ -415,7 +509,22 @@ Partial Class BuySellFuturesControl
         Public Const QUESTION_MARK As String = "QUESTION_MARK"
     End Class
 
-    Friend Sub GrpContract_Leave(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
+    ''' <summary>
+    ''' The contract chosen in the selector becomes the order's: its token, symbol, instrument, expiry,
+    ''' strike and option type, and the contract itself (lot, tick).
+    ''' </summary>
+    Friend Sub GrpContract_Leave(ByVal sender As Object, ByVal e As EventArgs)
+        Dim lobjContract As Utilities.ContractBase = TryCast(ContractControl.CurrentContract, Utilities.ContractBase)
+        If lobjContract Is Nothing Then Return
+        With m_objOrderEntry
+            .Token = lobjContract.Token
+            .Symbol = lobjContract.Symbol
+            .InstrumentName = lobjContract.InstrumentName
+            .ExpiryDate = CStr(lobjContract.ExpiryDate)
+            .StrikePrice = CStr(lobjContract.StrikePrice)
+            .OptionType = lobjContract.OptionType
+            .ContractInfo = lobjContract
+        End With
     End Sub
 
     Friend Const GUI_FRM_COL_SETTING_RESET As String = "GUI_FRM_COL_SETTING_RESET"
@@ -427,7 +536,12 @@ Partial Class BuySellFuturesControl
 
     Friend HashMap As Hashtable = New Hashtable
 
-    Friend htOrderPreferences As Object() = New Object(99) {}
+    ''' <summary>The user's order settings of an exchange, market and side.</summary>
+    Friend ReadOnly Property htOrderPreferences(ByVal pstrKey As String) As String()
+        Get
+            Return BuySellControl.OrderSettings(pstrKey)
+        End Get
+    End Property
 
     Friend Function InitialisePage() As Object
         Return Nothing
@@ -437,7 +551,7 @@ Partial Class BuySellFuturesControl
 
     Friend Const INVALID_STOPLOSS_MSG As String = "INVALID_STOPLOSS_MSG"
 
-    Friend Const IS_MODI_ENABLED As String = "IS_MODI_ENABLED"
+    Friend IS_MODI_ENABLED As Boolean
 
     Friend kendoGoodTillDate As Object
 
@@ -470,7 +584,7 @@ Partial Class BuySellFuturesControl
 
     Friend WithEvents lgnBackOfficeId As New LoginBackOfficeIdControl.BackOffice
 
-    Friend Const LIMIT_ORDER_CONFIRMATION As String = "LIMIT_ORDER_CONFIRMATION"
+    Friend LIMIT_ORDER_CONFIRMATION As Boolean
 
     Friend WithEvents LoginBackOfficeId As New LoginBackOfficeIdControl.BackOffice
 
@@ -494,15 +608,20 @@ Partial Class BuySellFuturesControl
 
     Friend modUtility As Object
 
-    Friend Const MultiLeg As String = "MultiLeg"
+    Friend MultiLeg As Boolean
 
-    Friend Const MY_ORDERBOOK As String = "MY_ORDERBOOK"
+    Friend MY_ORDERBOOK As Boolean
 
     Friend Const NSE_PRICE As String = "NSE_PRICE"
 
     Friend objBuySellRowData As Object
 
-    Friend objEMS As Object
+    ''' <summary>The exchange and market tables of the user.</summary>
+    Friend ReadOnly Property objEMS As Utilities.UtilitiesHelper.UtilityEMS
+        Get
+            Return Utilities.UtilitiesHelper.UtilityEMS.GetInstance
+        End Get
+    End Property
 
     Friend objNameToForm As Object() = New Object(99) {}
 
@@ -557,7 +676,9 @@ Partial Class BuySellFuturesControl
         Public Const ProductType As String = "ProductType"
     End Class
 
+    ''' <summary>The order went: its window shows the message (the order number) on the main window.</summary>
     Friend Sub OrderSentHandler(ByVal pstrMessage As String, ByVal pstrBuySellIndicator As String)
+        RaiseEvent ForceFullOrderSent(pstrMessage, pstrBuySellIndicator)
     End Sub
 
     Friend NotInheritable Class PinFrameWork
@@ -601,7 +722,7 @@ Partial Class BuySellFuturesControl
     Friend Sub RegisterControls(Optional ByVal p1 As Object = Nothing)
     End Sub
 
-    Friend Const REMEMBER_LAST_ORDERTYPE As String = "REMEMBER_LAST_ORDERTYPE"
+    Friend REMEMBER_LAST_ORDERTYPE As Boolean
 
     Friend Const REMEMBER_LAST_ORDERTYPE_TEXT As String = "REMEMBER_LAST_ORDERTYPE_TEXT"
 
@@ -643,10 +764,37 @@ Partial Class BuySellFuturesControl
     Friend Sub SetExchangeMarket(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
     End Sub
 
-    Friend Sub SetFirstTimeFlag(Optional ByVal p1 As Object = Nothing)
+    Friend Sub SetFirstTimeFlag(ByVal pblnFirstTime As Boolean)
+        IsFirstTimeFlag = pblnFirstTime
     End Sub
 
+    ''' <summary>
+    ''' Shows the order in the row: the user's derivative exchanges and markets with the order's chosen,
+    ''' the contracts of those in the selector (the order's contract when it has one), the order types,
+    ''' quantity, price, trigger price, disclosed quantity, validity and client.
+    ''' </summary>
     Friend Sub SetOrderPrefrences()
+        FillExchangeCombo()
+        For Each lstrExchange As String In {Constants.General.EX_NCDEX, Constants.General.EX_NMCE, Constants.General.EX_MCX, Constants.General.EX_DGCX}
+            If Not cbExchanges.Items.Contains(lstrExchange) Then cbExchanges.Items.Add(lstrExchange)
+        Next
+        cmbMarket.Items.Clear()
+        cmbMarket.Items.AddRange(New Object() {Constants.General.MKT_DERIVATIVE, Constants.General.MKT_CURRENCY, Constants.General.MKT_COMMODITIES})
+        With m_objOrderEntry
+            cmbMarket.Text = .Market
+            If .Exchange.Length > 0 Then cbExchanges.Text = .Exchange
+            ContractControl.SetExchangeMarket(.ExchangeID, .MarketID)
+            If .Token > 0 Then ContractControl.CurrentToken = .Token
+            cmbOrderType.Items.Clear()
+            cmbOrderType.Items.AddRange(New Object() {Constants.General.ORDER_TYPE_LIMIT, Constants.General.ORDER_TYPE_MKT, Constants.General.ORDER_TYPE_SL, Constants.General.ORDER_TYPE_SLM})
+            cmbOrderType.Text = If(cmbOrderType.Items.Contains(.BookType), .BookType, Constants.General.ORDER_TYPE_LIMIT)
+            txtVolume.Text = .Volume
+            txtPrice.Text = .Price
+            txtTriggerPrice.Text = .TriggerPrice
+            txtDisclosedVolume.Text = .DisclosedVolume
+            If .OrderRetentionStatus.Length > 0 Then cmbValidity.Text = .OrderRetentionStatus
+            If .BackOfficeId.Length > 0 Then cmbSubUser.SetTxtBackOfficeId = .BackOfficeId
+        End With
     End Sub
 
     Friend Sub SetOrdTypeBasedOnExchSegment(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
@@ -674,7 +822,12 @@ Partial Class BuySellFuturesControl
 
     Friend WithEvents tbProtection As New GUI.cmpTextbox
 
-    Friend WithEvents tbTrgPrice As New GUI.cmpTextbox
+    ''' <summary>The trigger price box of a stop loss order.</summary>
+    Friend ReadOnly Property tbTrgPrice As GUI.cmpTextbox
+        Get
+            Return txtCDOrdQty
+        End Get
+    End Property
 
     Friend ReadOnly Property tbTriggerPrice As GUI.cmpTextbox
         Get
@@ -734,7 +887,12 @@ Partial Class BuySellFuturesControl
         End Get
     End Property
 
-    Friend WithEvents txtDisclosedVolume As New GUI.cmpTextbox
+    ''' <summary>The disclosed quantity box.</summary>
+    Friend ReadOnly Property txtDisclosedVolume As GUI.cmpTextbox
+        Get
+            Return txtCDQty
+        End Get
+    End Property
 
     Friend ReadOnly Property txtDiscQty As GUI.cmpTextbox
         Get
@@ -759,9 +917,19 @@ Partial Class BuySellFuturesControl
         End Get
     End Property
 
-    Friend WithEvents txtQuantity As New GUI.cmpTextbox
+    ''' <summary>The quantity box.</summary>
+    Friend ReadOnly Property txtQuantity As GUI.cmpTextbox
+        Get
+            Return txtCDTotalQty
+        End Get
+    End Property
 
-    Friend WithEvents txtRemarks As New GUI.cmpTextbox
+    ''' <summary>The remarks of the order.</summary>
+    Friend ReadOnly Property txtRemarks As GUI.cmpTextbox
+        Get
+            Return txtCDOrderValidity
+        End Get
+    End Property
 
     ''' <summary>The designer's back-office id box, under the name the order preferences fill and focus it by.</summary>
     Friend ReadOnly Property txtSearchBackOfficeId As LoginBackOfficeIdControl.BackOffice
@@ -815,7 +983,30 @@ Partial Class BuySellFuturesControl
 
     Friend UtilityOrderDetails As Object
 
+    ''' <summary>
+    ''' Takes what the user entered into the order before it is checked and sent: the exchange, market and
+    ''' contract (not for a change of an order), quantity, price (none for a market order), trigger price,
+    ''' disclosed quantity, order type, validity, pro or client and the client's back-office id.
+    ''' </summary>
     Friend Sub ValidateFuturesOptionsOrder()
+        With m_objOrderEntry
+            If .Mode <> OrderMode.Modify Then
+                .Exchange = cbExchanges.Text
+                .Market = cmbMarket.Text
+                .Token = 0
+                .ContractInfo = Nothing
+                GrpContract_Leave(Nothing, Nothing)
+            End If
+            .Volume = txtVolume.Text
+            .Price = If(txtPrice.Enabled, txtPrice.Text, String.Empty)
+            .TriggerPrice = If(txtTriggerPrice.Enabled, txtTriggerPrice.Text, String.Empty)
+            .DisclosedVolume = txtDisclosedVolume.Text
+            If cmbOrderType.Text.Length > 0 Then .BookType = cmbOrderType.Text
+            .OrderRetentionStatus = cmbValidity.Text
+            .ProClientIndicator = cmbProClientIndicator.Text = Constants.General.PRO
+            .BackOfficeId = cmbSubUser.SubUserBackOfficeId
+            .UserRemarks = txtRemarks.Text
+        End With
     End Sub
 
     Friend Const VALIDATION_BANNED_QUERY_MSG As String = "VALIDATION_BANNED_QUERY_MSG"

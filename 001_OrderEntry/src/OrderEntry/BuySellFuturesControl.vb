@@ -10,7 +10,15 @@ Partial Public Class BuySellFuturesControl
     Inherits BuySellControlBase
     Implements IBuySellControl
     Private m_objBusinessLogic As Utilities.BusinessLogic
-    Private objDerivOrdEntry As DerivativesOrderEntry
+    ''' <summary>The order of the row, which its other parts keep as m_objOrderEntry.</summary>
+    Private Property objDerivOrdEntry As DerivativesOrderEntry
+        Get
+            Return m_objOrderEntry
+        End Get
+        Set(ByVal value As DerivativesOrderEntry)
+            m_objOrderEntry = value
+        End Set
+    End Property
     Private m_blnInstitutionalUser As Boolean
     Private m_key As String
     ''' <summary>

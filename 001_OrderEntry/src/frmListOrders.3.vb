@@ -15,7 +15,12 @@ Partial Public Class frmListOrders
 
     Private strWhere() As String
 
-    Public mStrStatus(,) As String
+    ''' <summary>
+    ''' The status filter of the book: the code sent (column 0) and the text shown (column 1). Row 0
+    ''' lists every order; 4 and 5 are the closed books (rejected, cancelled), which the live
+    ''' updates leave alone.
+    ''' </summary>
+    Public mStrStatus(,) As String = {{Constants.General.FILTER_ANY_VALUE, Constants.General.ALL}, {"1", "PENDING"}, {"2", "PART TRADED"}, {"3", "TRADED"}, {"4", "REJECTED"}, {"5", "CANCELLED"}}
     Private strHeaderHashKey As String
 
 #End Region 'Variable Declarations

@@ -113,7 +113,9 @@ Partial Public Class frmListOrders
                             objColumn = New RecordHelper(tmpStr)
 
                             ' Record 1 of the main reply and record 2 of the trailing segment are
-                            ' put where the lookup on the next line reads them.
+                            ' put where the lookup on the next line reads them (the segment made
+                            ' long enough to hold record 5).
+                            ReDim Preserve objColumn.records(5)
                             objColumn.records(1) = recordSplit.getRecord(1)
                             objColumn.records(5) = objColumn.records(2)
                             totalTrePrc = CDec(objColumn.getFieldByName(5, OrderListConstants.column_treprice, 1))

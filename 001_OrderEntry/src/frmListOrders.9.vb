@@ -32,10 +32,11 @@ Partial Public Class frmListOrders
     Private FrontOfficeFields() As String
 
     ''' <summary>
-    ''' List of fields
+    ''' The book type filter: the code sent (column 0) and the text shown (column 1): all, regular
+    ''' and stop loss orders.
     ''' </summary>
     ''' <remarks></remarks>
-    Public mStrBookType(,) As String
+    Public mStrBookType(,) As String = {{Constants.General.FILTER_ANY_VALUE, Constants.General.ALL}, {Constants.General.ORDER_TYPE_RL_SEARCH_STATUS_VALUE, Constants.General.ORDER_TYPE_RL}, {Constants.General.ORDER_TYPE_SL_SEARCH_STATUS_VALUE, Constants.General.ORDER_TYPE_SL}}
 
     Private arrdefaultValues() As String
 

@@ -271,12 +271,12 @@ Partial Public Class frmListOrders
     End Property
     Private ReadOnly Property cbxOrdersType As GUI.cmpCombobox
         Get
-            Return cmplblcombomarket
+            Return cmplblcombosubtype
         End Get
     End Property
     Private ReadOnly Property cmbTradePosition As GUI.cmpCombobox
         Get
-            Return cmplblcombomarket
+            Return cmplblcombosubtype
         End Get
     End Property
     Private ReadOnly Property TxtOrdNo As GUI.cmpTextbox
@@ -1280,6 +1280,25 @@ Partial Public Class frmListOrders
     Private m_cmbOrdType As New GUI.cmpCombobox
     Private cmbAllBuySell As New GUI.cmpCombobox
     Private cmbAccount As New GUI.cmpCombobox
+#End Region
+
+#Region "Load"
+    ''' <summary>
+    ''' The status and book type choices from their tables, the first (all) chosen; the login shows
+    ''' the book once hidden, so they are there before it is opened.
+    ''' </summary>
+    Private Sub frmListOrders_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+        cmbStatus.Items.Clear()
+        For lintRow As Integer = 0 To mStrStatus.GetUpperBound(0)
+            cmbStatus.Items.Add(mStrStatus(lintRow, 1))
+        Next
+        cmbbooktype.Items.Clear()
+        For lintRow As Integer = 0 To mStrBookType.GetUpperBound(0)
+            cmbbooktype.Items.Add(mStrBookType(lintRow, 1))
+        Next
+        cmbStatus.SelectedIndex = 0
+        cmbbooktype.SelectedIndex = 0
+    End Sub
 #End Region
 
 #Region "Fields"

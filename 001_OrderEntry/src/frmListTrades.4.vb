@@ -19,7 +19,7 @@ Partial Public Class frmListTrades
 
     Private holdingPayoutRatio As Double
 
-    Private m_UtilityEMS As Utilities.UtilitiesHelper.UtilityEMS
+    Private m_UtilityEMS As Utilities.UtilitiesHelper.UtilityEMS = Utilities.UtilitiesHelper.UtilityEMS.GetInstance
 
     ''' <summary>
     ''' Column positions come from SetColumnIndexes. -1 means the column is absent.
@@ -233,7 +233,7 @@ Partial Public Class frmListTrades
         ' the process, not only this form.
         Control.CheckForIllegalCrossThreadCalls = False
         ' Responses that arrive before the form has loaded are dropped.
-        If blnFormLoaded Then
+        If ScreenShown Then
             Infrastructure.Logger.WriteLog("" & DateTime.Now.ToString(""))
             ' Direct display hands the raw result on without parsing or locking.
             If blnDirectDisplay Then

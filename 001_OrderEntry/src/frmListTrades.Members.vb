@@ -486,11 +486,10 @@ Partial Public Class frmListTrades
         pobjDatabaseConn = LocalStore
     End Sub
 
-    ''' <summary>The search panel and the book's buttons are locked while a request is out.</summary>
+    ''' <summary>The search panel and the book's tool bar are locked while a request is out.</summary>
     Private Sub EnableControls(ByVal pblnEnable As Boolean)
         mLeftPnlCtrl.Enabled = pblnEnable
-        cmdFind.Enabled = pblnEnable
-        pnlButtons.Enabled = pblnEnable
+        pnlToolsTop.Enabled = pblnEnable
     End Sub
 
 End Class

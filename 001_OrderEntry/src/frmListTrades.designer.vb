@@ -21,15 +21,15 @@ Partial Class frmListTrades
     Friend WithEvents lblfrmname As System.Windows.Forms.Label
     Friend WithEvents lblOrderNumber As GUI.cmpLabel
     Friend WithEvents txtOrderNumber As GUI.cmpTextbox
-    Private WithEvents sbpValue As System.Windows.Forms.ToolStripStatusLabel
+    Private WithEvents sbpValue As New System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents sbpVWAP As System.Windows.Forms.ToolStripStatusLabel
-    Friend WithEvents sbarTotalBuy As System.Windows.Forms.ToolStripStatusLabel
-    Friend WithEvents sbarTotalBuyValue As System.Windows.Forms.ToolStripStatusLabel
-    Friend WithEvents sbpBuyAvgPrc As System.Windows.Forms.ToolStripStatusLabel
-    Friend WithEvents sbarTotalSell As System.Windows.Forms.ToolStripStatusLabel
-    Friend WithEvents sbarTotalSellValue As System.Windows.Forms.ToolStripStatusLabel
-    Friend WithEvents sbarNetQty As System.Windows.Forms.ToolStripStatusLabel
-    Friend WithEvents sbpSellAvgPrc As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents sbarTotalBuy As New System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents sbarTotalBuyValue As New System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents sbpBuyAvgPrc As New System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents sbarTotalSell As New System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents sbarTotalSellValue As New System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents sbarNetQty As New System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents sbpSellAvgPrc As New System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents dtpTradeTime As System.Windows.Forms.DateTimePicker
     Friend WithEvents lblTrdTime As GUI.cmpLabel
     Friend WithEvents CmpLabel1 As GUI.cmpLabel

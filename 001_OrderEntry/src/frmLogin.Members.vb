@@ -250,6 +250,7 @@ Partial Public Class frmLogin
     Private Sub LoadUserWorkspace()
         Try
             gobjKeyMapController = New KeyMaps.KeyMapController(CLng(큕.Globals.gobjLoginDetails.UserId), Application.ProductName)
+            GUI.cmpForm.FormColumnHash = gobjKeyMapController.FormColumnHash
         Catch ex As Exception
             Logger.WriteLog("LoadUserWorkspace : " & ex.Message)
         End Try

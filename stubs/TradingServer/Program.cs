@@ -326,13 +326,13 @@ namespace TradingServer
             return string.Join("~", records);
         }
 
-        string OrderBook(Request r) => r.Session == null ? Failed + "|Not logged in" : List(
+        string OrderBook(Request r) => r.Session == null ? Failed + "|Not logged in" : Book(
             new[] { "OEID", "EX. ORDER NO", "EXCH", "SEGMENT", "INST TYPE", "SYMBOL", "TOKEN", "BUY/SELL", "VOLUME", "PENDING QTY", "TRADED QTY", "PRICE", "STATUS", "TIME" },
             "NSSSSSSSNNNNSS",
             market.Orders(r.Session.UserId).Select(o => new[] { o.Number.ToString(), o.Number.ToString(), ExchangeName(o.Exchange), Name(Segments, o.Segment), o.Instrument, o.Symbol, o.Token,
                 o.Buy ? General.BUY : General.SELL, o.Quantity.ToString(), (o.Status == Market.Cancelled ? 0 : o.Pending).ToString(), (o.Quantity - o.Pending).ToString(), Money(o.Price), o.Status, o.Time.ToString("HH:mm:ss") }));
 
-        string TradeBook(Request r) => r.Session == null ? Failed + "|Not logged in" : List(
+        string TradeBook(Request r) => r.Session == null ? Failed + "|Not logged in" : Book(
             new[] { "TRID", "ORD. NO", "EXCH", "SEGMENT", "INST TYPE", "SYMBOL", "TOKEN", "BUY/SELL", "QTY", "PRICE", "TIME" },
             "NNSSSSSSNNS",
             market.Trades(r.Session.UserId).Select(t => new[] { t.Number.ToString(), t.OrderNumber.ToString(), ExchangeName(t.Exchange), Name(Segments, t.Segment), t.Instrument, t.Symbol, t.Token,
@@ -340,7 +340,7 @@ namespace TradingServer
 
         // Net position per scrip: bought and sold quantity and value, net quantity and the
         // mark-to-market at the scrip's last price.
-        string NetPosition(Request r) => r.Session == null ? Failed + "|Not logged in" : List(
+        string NetPosition(Request r) => r.Session == null ? Failed + "|Not logged in" : Book(
             new[] { "EXCH", "SEGMENT", "SYMBOL", "TOKEN", "BUY QTY", "B. Val", "SELL QTY", "S. Val", "NET QTY", "LTP", "MTM" },
             "SSSSNNNNNNN",
             market.Trades(r.Session.UserId).GroupBy(t => t.Exchange + "|" + t.Token).Select(g =>

@@ -1,0 +1,88 @@
+Imports System.Windows.Forms
+Imports Xunit
+
+''' <summary>
+''' The books of the main window (order book, trade book, net position, MTM, margins) through the
+''' program's own start against the stand-in trading server: orders are sent as the order entry
+''' sends them, the book is opened by the handler that the ribbon calls, and what it lists is read.
+''' </summary>
+Public Class booksTests
+
+    ''' <summary>A cash order of the scrip 2885 of NSE, sent through the order entry's own class; its number as the server gave it.</summary>
+    Private Shared Function Place(ByVal pstrSide As String, ByVal pstrQuantity As String, ByVal pstrPrice As String) As String
+        Dim lobjOrder As New OrderEntry.CashOrderEntry() With {.Exchange = Constants.General.EX_NSE, .Token = 2885, .Symbol = "RELIANCE",
+            .BuySellIndicator = pstrSide, .Volume = pstrQuantity, .Price = pstrPrice, .BackOfficeId = "DEMO"}
+        Dim lstrMessage As String = "", lintError As Integer
+        Assert.True(lobjOrder.SaveOrder(Nothing, lstrMessage, lintError, True, True, False), lstrMessage)
+        Return lobjOrder.OrderNumber
+    End Function
+
+    ''' <summary>The rows of a book's list, each as its cells by column name.</summary>
+    Private Shared Function Rows(ByVal pobjList As InheritedList.InheritedVirtualListfast) As List(Of Dictionary(Of String, String))
+        Dim lobjRows As New List(Of Dictionary(Of String, String))
+        For lintRow As Integer = 0 To pobjList.GetItemCountNew() - 1
+            Dim lobjRow As New Dictionary(Of String, String)
+            For lintColumn As Integer = 0 To pobjList.Columns.Count - 1
+                lobjRow(pobjList.Columns(lintColumn).Text) = pobjList.GetItemAtNew(lintRow, lintColumn)
+            Next
+            lobjRows.Add(lobjRow)
+        Next
+        Return lobjRows
+    End Function
+
+    ''' <summary>
+    ''' Logs in, sends a buy of 10 at 100 and a crossing sell of 4 at 99, opens the book and waits
+    ''' (a few seconds at most) until its list has the rows expected. Returns the two order numbers
+    ''' and the rows.
+    ''' </summary>
+    Private Shared Function OpenBook(ByVal pobjOpen As Action(Of frmMDI), ByVal pobjList As Func(Of frmMDI, InheritedList.InheritedVirtualListfast), ByVal pintRows As Integer, ByRef pstrBuy As String, ByRef pstrSell As String) As List(Of Dictionary(Of String, String))
+        Dim lobjRows As List(Of Dictionary(Of String, String)) = Nothing
+        Dim lstrBuy As String = Nothing, lstrSell As String = Nothing
+        Dim lintTicks As Integer
+        Using New ProgramRun.StandInSetup()
+            ProgramRun.LogIn("DEMO", "demo123", False,
+                Function(pobjMain, pobjTexts)
+                    lintTicks += 1
+                    If lintTicks = 1 Then
+                        lstrBuy = Place(Constants.General.BUY, "10", "100")
+                        lstrSell = Place(Constants.General.SELL, "4", "99")
+                        pobjOpen(pobjMain)
+                        Return False
+                    End If
+                    Dim lobjList As InheritedList.InheritedVirtualListfast = pobjList(pobjMain)
+                    lobjRows = If(lobjList Is Nothing, New List(Of Dictionary(Of String, String)), Rows(lobjList))
+                    Return lobjRows.Count >= pintRows OrElse lintTicks > 50
+                End Function)
+        End Using
+        pstrBuy = lstrBuy
+        pstrSell = lstrSell
+        Return lobjRows
+    End Function
+
+    ' F3, the order book: both orders with the numbers the server gave them, the buy partly traded
+    ' (6 of 10 pending) and the sell traded in full.
+    <Fact>
+    Public Sub TheOrderBookListsTheOrdersWithTheServersNumbers()
+        Dim lstrBuy As String = Nothing, lstrSell As String = Nothing
+        Dim lobjRows = OpenBook(Sub(m) m.mntOrders_Click(), Function(m) 큕.Globals.gfrmOrders.vsvlistOrders, 2, lstrBuy, lstrSell)
+        Assert.Equal(2, lobjRows.Count)
+        Dim lobjBuy = lobjRows.Single(Function(r) r("OEID") = lstrBuy)
+        Dim lobjSell = lobjRows.Single(Function(r) r("OEID") = lstrSell)
+        Assert.Equal({"BUY", "10", "6", "4"}, {lobjBuy("BUY/SELL"), lobjBuy("VOLUME"), lobjBuy("PENDING QTY"), lobjBuy("TRADED QTY")})
+        Assert.Equal({"SELL", "4", "0", "4"}, {lobjSell("BUY/SELL"), lobjSell("VOLUME"), lobjSell("PENDING QTY"), lobjSell("TRADED QTY")})
+    End Sub
+
+    ' F8, the trade book: the crossing buy and sell give one trade of 4 on each side, at the price
+    ' of the order that rested in the book (the buy at 100).
+    <Fact>
+    Public Sub ACrossingBuyAndSellShowInTheTradeBook()
+        Dim lstrBuy As String = Nothing, lstrSell As String = Nothing
+        Dim lobjRows = OpenBook(Sub(m) m.mntTrades_Click(), Function(m) 큕.Globals.gfrmTrades.lstOrders, 2, lstrBuy, lstrSell)
+        Assert.Equal(2, lobjRows.Count)
+        Dim lobjBuy = lobjRows.Single(Function(r) r("ORD. NO") = lstrBuy)
+        Dim lobjSell = lobjRows.Single(Function(r) r("ORD. NO") = lstrSell)
+        Assert.Equal({"BUY", "4", "100.00"}, {lobjBuy("BUY/SELL"), lobjBuy("QTY"), lobjBuy("PRICE")})
+        Assert.Equal({"SELL", "4", "100.00"}, {lobjSell("BUY/SELL"), lobjSell("QTY"), lobjSell("PRICE")})
+    End Sub
+
+End Class

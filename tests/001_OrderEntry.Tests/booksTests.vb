@@ -85,4 +85,22 @@ Public Class booksTests
         Assert.Equal({"SELL", "4", "100.00"}, {lobjSell("BUY/SELL"), lobjSell("QTY"), lobjSell("PRICE")})
     End Sub
 
+    ' The order book's status filter: with TRADED chosen (row 3 of its status table), opening the
+    ' book again lists only the sell that traded in full, not the partly traded buy.
+    <Fact>
+    Public Sub TheOrderBooksStatusFilterListsOnlyTheOrdersOfThatStatus()
+        Dim lstrBuy As String = Nothing, lstrSell As String = Nothing
+        Dim lintOpened As Integer
+        Dim lobjRows = OpenBook(Sub(m) m.mntOrders_Click(),
+            Function(m)
+                lintOpened += 1
+                If lintOpened = 5 Then
+                    큕.Globals.gfrmOrders.cmplblcombosubtype.SelectedIndex = 3
+                    m.mntOrders_Click()
+                End If
+                Return If(lintOpened > 15, 큕.Globals.gfrmOrders.vsvlistOrders, Nothing)
+            End Function, 1, lstrBuy, lstrSell)
+        Assert.Equal({lstrSell}, lobjRows.Select(Function(r) r("OEID")).ToArray())
+    End Sub
+
 End Class

@@ -127,6 +127,8 @@ Public NotInheritable Class ProgramRun
             GetType(frmLogin).Assembly.EntryPoint.Invoke(Nothing, Nothing)
         Finally
             lobjTimer.Dispose()
+            ' The windows the run left open (the books hide themselves when closed) end with it, as with the program's process.
+            For Each lobjLeft As Form In Application.OpenForms.Cast(Of Form)().ToList() : lobjLeft.Dispose() : Next
         End Try
         Return lobjTexts
     End Function

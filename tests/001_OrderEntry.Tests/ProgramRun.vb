@@ -113,6 +113,8 @@ Public NotInheritable Class ProgramRun
                 End If
             End Sub
         lobjTimer.Start()
+        ' Each run starts as the program's own process does: without the books an earlier run's login made.
+        큕.Globals.gfrmOrders = Nothing : 큕.Globals.gfrmTrades = Nothing : 큕.Globals.gfrmNetPosition = Nothing
         Try
             GetType(frmLogin).Assembly.EntryPoint.Invoke(Nothing, Nothing)
         Finally

@@ -138,7 +138,15 @@ Partial Friend Module Globals
     Public MisReport As Utilities.BusinessLogic = Utilities.BusinessLogic.GetInstance
     Public gobjScriptMaster As Utilities.UtilitiesHelper.UtilityScript
     Public gobjEMS As Utilities.UtilitiesHelper.UtilityEMS
-    Public gstrPassword As String
+    ''' <summary>The session's login password: modMDI's, which a password change also sets.</summary>
+    Public Property gstrPassword As String
+        Get
+            Return modMDI.gstrPassword
+        End Get
+        Set(ByVal value As String)
+            modMDI.gstrPassword = value
+        End Set
+    End Property
     Public gstrTransactionPassword As String
     Public gstrBackOfficeId As String
     Public gstrClientCode As String

@@ -16,6 +16,12 @@ Public Class sessionTests
         Public ReadOnly Steps As New List(Of Func(Of frmMDI, Boolean))
         Private mintStep As Integer
 
+        Public ReadOnly Property Finished As Boolean
+            Get
+                Return mintStep >= Steps.Count
+            End Get
+        End Property
+
         Public Function Tick(ByVal pobjMain As frmMDI, ByVal pobjTexts As List(Of String)) As Boolean
             Dim lobjBox As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.GetType().FullName = "CommonDialog.CustomDialogWindow")
             If lobjBox IsNot Nothing Then
@@ -24,7 +30,7 @@ Public Class sessionTests
                 Return False
             End If
             If mintStep < Steps.Count AndAlso Steps(mintStep)(pobjMain) Then mintStep += 1
-            Return mintStep >= Steps.Count
+            Return Finished
         End Function
 
         Public Sub Run()
@@ -58,12 +64,26 @@ Public Class sessionTests
         Return Function(m) pobjUser.Messages.Count >= pintCount
     End Function
 
+    ''' <summary>Types the password into the lock window and presses its login button.</summary>
+    Private Shared Function Unlock(ByVal pstrPassword As String) As Func(Of frmMDI, Boolean)
+        Return InWindow(Of frmLockTerminal)(
+            Sub(f)
+                f.txtPassword.Text = pstrPassword
+                f.btnLogin.PerformClick()
+            End Sub)
+    End Function
+
+    ''' <summary>Waits until no window of the type is open.</summary>
+    Private Shared Function Closed(Of T As Form)() As Func(Of frmMDI, Boolean)
+        Return Function(m) Not Application.OpenForms.OfType(Of T)().Any(Function(f) f.Visible)
+    End Function
+
     ' The login password is changed from the menu: the server refuses a wrong old password with
-    ' its message, shown by the window, then takes the right one; the session keeps the new one.
+    ' its message, shown by the window, then takes the right one; the lock window then opens to
+    ' the new password.
     <Fact>
     Public Sub ChangePasswordIsRefusedForAWrongOldPasswordThenChanged()
         Dim lobjUser As New User()
-        Dim lstrKept As String = Nothing
         Dim lobjFill = Function(pstrOld As String) InWindow(Of frmChangePwd)(
             Sub(f)
                 f.txtOldPwd.Text = pstrOld
@@ -72,16 +92,24 @@ Public Class sessionTests
                 f.btnSubmit.PerformClick()
             End Sub)
         lobjUser.Steps.AddRange({Menu("ChangePasswordToolStripMenuItem_Click"), lobjFill("wrong1"), Shown(lobjUser, 1), lobjFill("demo123"), Shown(lobjUser, 2),
-                                 Function(m) Not Application.OpenForms.OfType(Of frmChangePwd)().Any(Function(f) f.Visible),
-                                 Function(m)
-                                     lstrKept = 큕.Globals.gstrPassword
-                                     Return True
-                                 End Function})
+                                 Closed(Of frmChangePwd)(), Menu("winLockTerminal_Click"), Unlock("fresh123"), Closed(Of frmLockTerminal)()})
         lobjUser.Run()
+        Assert.True(lobjUser.Finished)
         Assert.Equal(2, lobjUser.Messages.Count)
         Assert.Contains("Old password is wrong", lobjUser.Messages(0))
         Assert.Contains("The password has been changed", lobjUser.Messages(1))
-        Assert.Equal("fresh123", lstrKept)
+    End Sub
+
+    ' The terminal locked from the menu stays locked after a wrong password, with the window's
+    ' refusal, and opens to the login password.
+    <Fact>
+    Public Sub TheLockedTerminalOpensOnlyToTheLoginPassword()
+        Dim lobjUser As New User()
+        lobjUser.Steps.AddRange({Menu("winLockTerminal_Click"), Unlock("wrong1"), Shown(lobjUser, 1), Unlock("demo123"), Closed(Of frmLockTerminal)()})
+        lobjUser.Run()
+        Assert.True(lobjUser.Finished)
+        Assert.Single(lobjUser.Messages)
+        Assert.Contains("password provided is incorrect", lobjUser.Messages(0))
     End Sub
 
     ' The net position's key is changed from F9 to F6 in the key map settings: once the window
@@ -105,7 +133,7 @@ Public Class sessionTests
                     CType(f.Controls.Find("btnCancel", True)(0), Button).PerformClick()
                 End Sub),
             Function(m) Not Application.OpenForms.OfType(Of KeyMaps.frmFormMaster)().Any(),
-            Function(m) True,
+            Function(m) True, Function(m) True, Function(m) True, Function(m) True, Function(m) True,
             Function(m)
                 m.frmMDI_KeyDown(m, New KeyEventArgs(Keys.F9))
                 lblnOpenedByF9 = lobjPositionShown()

@@ -64,7 +64,8 @@ Public MustInherit Class MaintainedListForm
 
     ''' <summary>Lists the rows again from the server.</summary>
     Protected Sub ListAgain()
-        Dim lobjRecord As New RecordHelper(GetDataFromServer(mstrListServlet, New String() {}, New String() {}))
+        ' The request fills the two slots with the session key and the thick-client pair.
+        Dim lobjRecord As New RecordHelper(GetDataFromServer(mstrListServlet, New String() {"", ""}, New String() {"", ""}))
         If lobjRecord.getField(0, 0) <> General.SUCCESS_FLAG Then
             MyMessage.Show(lobjRecord.getField(0, 1), Text, Text, CustomDialogIcons.Exclamation)
             Return
@@ -99,7 +100,7 @@ Public MustInherit Class MaintainedListForm
         Dim llngId As Long = SelectedId()
         If llngId <= 0 Then Return
         If MyMessage.Show("Delete the selected " & mstrItem & "?", Text, Text, CustomDialogButtons.YesNo, CustomDialogIcons.Question) <> CustomDialogResults.Yes Then Return
-        Dim lobjRecord As New RecordHelper(GetDataFromServer(mstrDeleteServlet, New String() {mstrIdParameter}, New String() {CStr(llngId)}))
+        Dim lobjRecord As New RecordHelper(GetDataFromServer(mstrDeleteServlet, New String() {mstrIdParameter, "", ""}, New String() {CStr(llngId), "", ""}))
         If lobjRecord.getField(0, 0) <> General.SUCCESS_FLAG Then
             MyMessage.Show(lobjRecord.getField(0, 1), Text, Text, CustomDialogIcons.Exclamation)
         End If

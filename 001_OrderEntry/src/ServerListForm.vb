@@ -22,7 +22,8 @@ Public Class ServerListForm
     ''' <summary>Asks for the list again, with the names and values of the filter given.</summary>
     Public Overridable Sub OpenReport(Optional ByVal pstrNames As String() = Nothing, Optional ByVal pstrValues As String() = Nothing)
         Try
-            Dim lstrReply As String = GetDataFromServer(mstrServlet, If(pstrNames, New String() {}), If(pstrValues, New String() {}))
+            ' Two more slots, which the request fills with the session key and the thick-client pair.
+            Dim lstrReply As String = GetDataFromServer(mstrServlet, If(pstrNames, New String() {}).Concat({"", ""}).ToArray(), If(pstrValues, New String() {}).Concat({"", ""}).ToArray())
             ctlList.Items.Clear()
             ctlList.SetMessage(lstrReply)
         Catch ex As Exception

@@ -75,7 +75,7 @@ Public Class frmDPTransfer
         m_NavigateUrl += GUI.Constants.WEB_DP_TRANSFER_PARAM4
 
         If Not Global.MiteVia.SystemInformation.IsIndexClient Then
-            m_NavigateUrl += Global.MiteVia.SystemInformation.UserSettings.UserType
+            m_NavigateUrl &= Global.MiteVia.SystemInformation.UserSettings.UserType
         Else
             m_NavigateUrl += GUI.Constants.IA_USER
         End If

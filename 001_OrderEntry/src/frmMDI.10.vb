@@ -176,10 +176,9 @@ Partial Public Class frmMDI
 
 #Region "Region for SLB & Institutional trades Book"
     ''' <summary>
-    ''' Wired to MdiChildActivate, so this runs every time any MDI child window is activated, not
-    ''' from a menu click.
+    ''' Opens the institutional trade book, or brings the open one to the front and refreshes it.
     ''' </summary>
-    Private Sub ShowInstitutionalTradeBook() Handles Me.MdiChildActivate
+    Private Sub ShowInstitutionalTradeBook()
         OpenInstitutionalTradeBook(Nothing)
     End Sub
 

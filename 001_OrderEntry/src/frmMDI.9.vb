@@ -285,6 +285,7 @@ Partial Public Class frmMDI
                 ' FrmActiveChild must be a cmpForm here, otherwise DirectCast throws and the Catch
                 ' logs it. The export uses MyText, while the error log uses Text.
                 showExport.FormName = DirectCast(FrmActiveChild, cmpForm).MyText
+                ExportData.frmExport.UserName = gobjUtilityLoginDetails.UserLoginId
                 showExport.CtlListView1 = ctlListView1
                 showExport.CtlListView2 = ctlListView2
                 showExport.ShowForm()

@@ -26,7 +26,7 @@ namespace TradingServer
 
     class Request
     {
-        public string Host;
+        public string Host, Client;
         public int Port;
         public List<KeyValuePair<string, string>> Fields;
         public Session Session;
@@ -155,7 +155,7 @@ namespace TradingServer
             else if (encoding.Contains("deflate")) body = new DeflateStream(body, CompressionMode.Decompress);
             string text;
             using (var reader = new StreamReader(body, Encoding.UTF8)) text = reader.ReadToEnd();
-            var request = new Request { Host = http.Url.Host, Port = http.Url.Port, Fields = Decode(http.Url.Query.TrimStart('?')).Concat(Decode(text)).ToList() };
+            var request = new Request { Host = http.Url.Host, Port = http.Url.Port, Client = http.RemoteEndPoint?.Address.ToString() ?? "", Fields = Decode(http.Url.Query.TrimStart('?')).Concat(Decode(text)).ToList() };
             lock (sessions) request.Session = sessions.FirstOrDefault(s => request.Fields.Any(f => f.Value == s.Key));
             return request;
         }

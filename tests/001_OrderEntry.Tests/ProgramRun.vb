@@ -113,10 +113,14 @@ Public NotInheritable Class ProgramRun
                 End If
             End Sub
         lobjTimer.Start()
+        ' Each run starts as the program's own process does: without the books an earlier run's login made.
+        큕.Globals.gfrmOrders = Nothing : 큕.Globals.gfrmTrades = Nothing : 큕.Globals.gfrmNetPosition = Nothing
         Try
             GetType(frmLogin).Assembly.EntryPoint.Invoke(Nothing, Nothing)
         Finally
             lobjTimer.Dispose()
+            ' The windows that hid instead of closing would keep a later run's exit from closing.
+            For Each lobjForm As Form In Application.OpenForms.Cast(Of Form)().ToList() : lobjForm.Dispose() : Next
         End Try
         Return lobjTexts
     End Function

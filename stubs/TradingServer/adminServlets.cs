@@ -1,0 +1,125 @@
+// The requests of the main program's report and administration screens: the user audit report
+// (every login kept with its session), and the records that the administration pages keep on the
+// server (IP address ranges ...): each record is the fields the page sent, under the page's own
+// names, kept in memory, listed, fetched back for editing, changed and deleted.
+using System;
+using System.Collections.Generic;
+using System.Globalization;
+using System.Linq;
+using Constants;
+
+namespace TradingServer
+{
+    partial class Server
+    {
+        /// <summary>One kind of record that a page keeps: each the fields it sent, with its id.</summary>
+        class Kept
+        {
+            public readonly List<List<KeyValuePair<string, string>>> Rows = new List<List<KeyValuePair<string, string>>>();
+            public long LastId;
+        }
+
+        readonly Dictionary<string, Kept> kept = new Dictionary<string, Kept>();
+        /// <summary>The logins: login id | session | client address | machine | time | user id.</summary>
+        readonly List<string[]> audit = new List<string[]>();
+
+        partial void AddReportAndAdminServlets()
+        {
+            var login = servlets["UrlLogin"];
+            servlets["UrlLogin"] = r => Audited(r, login(r));
+            servlets["/UserManager/UserAuditReport"] = AuditReport;
+
+            Keep(UserConstants.URL_LIST_I_P_ADDRESS, UserConstants.URL_ADD_I_P_ADDRESS, UserConstants.URL_EDIT_I_P_ADDRESS,
+                UserConstants.URL_PRE_EDIT_I_P_ADDRESS, UserConstants.URL_DELETE_I_P_ADDRESS, UserConstants.PARAMIPADDRESSID);
+        }
+
+        // A login that the server let in is kept for the audit report, with its session.
+        string Audited(Request r, string reply)
+        {
+            if (!reply.StartsWith(LoginOk + "|")) return reply;
+            var fields = reply.Split('~')[1].Split('|');
+            string loginId;
+            lock (sessions) loginId = sessions.First(s => s.Key == fields[1]).LoginId;
+            lock (audit) audit.Add(new[] { loginId, fields[1], r.Client, r.Named("MachineId"), DateTime.Now.ToString("dd-MMM-yyyy HH:mm:ss", CultureInfo.InvariantCulture), fields[0], fields[5] });
+            return reply;
+        }
+
+        // The audit report: the logins of a login id (all when none is given) between two dates.
+        // Record 0 is the status; each login a record: login id | session | address | machine |
+        // date | user id | role type | owner | status | last logged | currency | language.
+        string AuditReport(Request r)
+        {
+            if (r.Session == null) return Failed + "|Not logged in";
+            string loginId = r.Named(UserConstants.PARAMUSERLOGINID).Trim();
+            Func<string, DateTime> day = s => DateTime.TryParseExact(s, "dd-MMM-yyyy", CultureInfo.InvariantCulture, DateTimeStyles.None, out DateTime d) ? d : DateTime.Today;
+            DateTime from = day(r.Named("DateFrom")), to = day(r.Named("DateTo"));
+            lock (audit)
+            {
+                var rows = audit.Where(a => (loginId.Length == 0 || a[0].Equals(loginId, StringComparison.OrdinalIgnoreCase))
+                                            && day(a[4].Substring(0, 11)) >= from && day(a[4].Substring(0, 11)) <= to)
+                                .Select(a => string.Join("|", a[0], a[1], a[2], a[3], a[4], a[5], a[6], "", "", a[4], "", ""));
+                return string.Join("~", new[] { Ok + "|" }.Concat(rows));
+            }
+        }
+
+        /// <summary>
+        /// Registers the list, add, edit, fetch and delete requests of one kind of record. A record
+        /// is the named fields its page sent (the session's key and the client's pair, which carry
+        /// no name, left out); its id is its first field, or the id parameter where one is named.
+        /// </summary>
+        void Keep(string list, string add, string edit, string fetch, string delete, string idParameter)
+        {
+            var store = new Kept();
+            kept[list] = store;
+            servlets[list] = r => r.Session == null ? Failed + "|Not logged in" : Listed(store);
+            servlets[add] = servlets[edit] = r => r.Session == null ? Failed + "|Not logged in" : Saved(store, r);
+            servlets[fetch] = r => r.Session == null ? Failed + "|Not logged in" : Fetched(store, Id(r, idParameter));
+            servlets[delete] = r =>
+            {
+                if (r.Session == null) return Failed + "|Not logged in";
+                lock (store) return store.Rows.RemoveAll(row => row[0].Value == Id(r, idParameter).ToString()) > 0 ? Ok + "|Deleted" : Failed + "|No record " + Id(r, idParameter);
+            };
+        }
+
+        static long Id(Request r, string idParameter)
+        {
+            long.TryParse(r.Named(idParameter).Length > 0 ? r.Named(idParameter) : r.Fields.Where(f => f.Key.Length > 0).Select(f => f.Value).FirstOrDefault(), out long id);
+            return id;
+        }
+
+        // A record with an id that is kept is replaced; any other is added under the next id.
+        static string Saved(Kept store, Request r)
+        {
+            var fields = r.Fields.Where(f => f.Key.Length > 0).ToList();
+            if (fields.Count == 0) return Failed + "|Nothing to save";
+            lock (store)
+            {
+                long.TryParse(fields[0].Value, out long id);
+                int at = store.Rows.FindIndex(row => row[0].Value == id.ToString());
+                if (id <= 0 || at < 0) id = ++store.LastId;
+                fields[0] = new KeyValuePair<string, string>(fields[0].Key, id.ToString());
+                if (at >= 0) store.Rows[at] = fields; else store.Rows.Add(fields);
+                return Ok + "|Saved|" + id;
+            }
+        }
+
+        static string Listed(Kept store)
+        {
+            lock (store)
+            {
+                var columns = store.Rows.Count > 0 ? store.Rows[0].Select(f => f.Key).ToArray() : new string[0];
+                return List(columns, new string('S', columns.Length), store.Rows.Select(row => row.Select(f => f.Value).ToArray()));
+            }
+        }
+
+        // Record 1 holds the record's values in the order they were sent.
+        static string Fetched(Kept store, long id)
+        {
+            lock (store)
+            {
+                var row = store.Rows.FirstOrDefault(x => x[0].Value == id.ToString());
+                return row == null ? Failed + "|No record " + id : Ok + "|~" + string.Join("|", row.Select(f => f.Value));
+            }
+        }
+    }
+}

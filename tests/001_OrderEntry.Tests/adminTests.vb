@@ -1,0 +1,166 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports Xunit
+
+''' <summary>
+''' The report, export, limits, funds and administration jobs of the main window, each started as the
+''' ribbon starts it (the handler that InitializeMenu wires) in the logged-in program, against the
+''' stand-in trading server.
+''' </summary>
+Public Class adminTests
+
+    ''' <summary>
+    ''' Plays the user's steps in the main window. Each step runs outside the timer's tick, so that
+    ''' the message boxes it opens can be answered meanwhile, and is run again on later ticks until
+    ''' it returns True. A modal window is handed to the answer (when it returns False) or closed
+    ''' with its first button; the texts of each are kept.
+    ''' </summary>
+    Private Class Player
+        Public ReadOnly Messages As New List(Of String)
+        Public Answer As Func(Of Form, Boolean) = Function(f) False
+        ''' <summary>What a step threw; the steps after it are dropped.</summary>
+        Public Failure As Exception
+        Private ReadOnly mobjSteps As New Queue(Of Func(Of frmMDI, Boolean))
+        Private mblnBusy As Boolean
+
+        Public Sub New(ParamArray pobjSteps As Func(Of frmMDI, Boolean)())
+            For Each lobjStep In pobjSteps
+                mobjSteps.Enqueue(lobjStep)
+            Next
+        End Sub
+
+        Public Function Tick(ByVal pobjMain As frmMDI, ByVal pobjTexts As List(Of String)) As Boolean
+            Dim lobjModal As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.Modal)
+            If lobjModal IsNot Nothing Then
+                If Not Answer(lobjModal) Then
+                    Messages.Add(String.Join(" ", ProgramRun.Texts(lobjModal)))
+                    ProgramRun.Buttons(lobjModal).First().PerformClick()
+                End If
+                Return False
+            End If
+            If mblnBusy Then Return False
+            If mobjSteps.Count = 0 Then Return True
+            mblnBusy = True
+            pobjMain.BeginInvoke(New System.Action(
+                Sub()
+                    Try
+                        If mobjSteps.Peek()(pobjMain) Then mobjSteps.Dequeue()
+                    Catch ex As Exception
+                        Failure = ex
+                        mobjSteps.Clear()
+                    Finally
+                        mblnBusy = False
+                    End Try
+                End Sub))
+            Return False
+        End Function
+    End Class
+
+    ''' <summary>Calls a handler of the main window by name, as the ribbon's event calls it.</summary>
+    Private Shared Function Menu(ByVal pstrHandler As String) As Func(Of frmMDI, Boolean)
+        Return Function(pobjMain)
+                   GetType(frmMDI).GetMethod(pstrHandler, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic, Nothing, Type.EmptyTypes, Nothing).Invoke(pobjMain, Nothing)
+                   Return True
+               End Function
+    End Function
+
+    Private Shared Function Open(Of T As Form)() As T
+        Return Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
+    End Function
+
+    ''' <summary>A control of a window by its name (a field, or the property of a WithEvents field).</summary>
+    Private Shared Function Field(Of T)(ByVal pobjForm As Object, ByVal pstrName As String) As T
+        Const lintAll As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
+        Dim lobjProperty As PropertyInfo = pobjForm.GetType().GetProperty(pstrName, lintAll)
+        If lobjProperty IsNot Nothing Then Return CType(lobjProperty.GetValue(pobjForm), T)
+        Return CType(pobjForm.GetType().GetField(pstrName, lintAll).GetValue(pobjForm), T)
+    End Function
+
+    ''' <summary>The cells of a list, one line a row, tab-separated.</summary>
+    Private Shared Function Rows(ByVal pobjList As ListView) As List(Of String)
+        Return pobjList.Items.Cast(Of ListViewItem)().Select(Function(i) String.Join(vbTab, i.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(s) s.Text))).ToList()
+    End Function
+
+    ' The report centre (the client report of the ribbon) shows the audit of the logins that the
+    ' server returns for the login id asked for: the session of this login among them.
+    <Fact>
+    Public Sub TheReportCentreListsTheLoginsTheServerReturns()
+        Dim lobjShown As New List(Of String)
+        Using New ProgramRun.StandInSetup()
+            Dim lobjPlayer As New Player(
+                Menu("mntClientReport_Click"),
+                Function(m)
+                    Dim lfrmReport As ElreLio.frmreports = Open(Of ElreLio.frmreports)()
+                    If lfrmReport Is Nothing Then Return False
+                    Field(Of TextBox)(lfrmReport, "txtLoginId").Text = "demo"
+                    Field(Of Button)(lfrmReport, "Cmpbtnview").PerformClick()
+                    Dim lobjGrid As DataGridView = Field(Of Control)(lfrmReport, "ReportViewer1").Controls.OfType(Of DataGridView)().First()
+                    For Each lobjRow As DataGridViewRow In lobjGrid.Rows
+                        lobjShown.Add(String.Join("|", lobjRow.Cells.Cast(Of DataGridViewCell)().Select(Function(c) Convert.ToString(c.Value))))
+                    Next
+                    Return True
+                End Function)
+            ProgramRun.LogIn("DEMO", "demo123", False, AddressOf lobjPlayer.Tick)
+            If lobjPlayer.Failure IsNot Nothing Then Throw lobjPlayer.Failure
+        End Using
+        Dim lstrShown As String = Assert.Single(lobjShown)
+        Assert.StartsWith("DEMO,1001," & Constants.UserBean.USER_TYPE_NORMAL, lstrShown)
+        Assert.Contains(큕.Globals.gobjLoginDetails.LoginKeyValue, lstrShown)
+    End Sub
+
+    ' An IP address range added through its maintenance window is listed from the server, and the
+    ' ribbon's export to Excel writes the rows the list shows.
+    <Fact>
+    Public Sub AnAddedIPAddressIsListedAndExportedToExcel()
+        Dim lobjListed As List(Of String) = Nothing
+        Dim lstrBook As String = Path.Combine(Path.GetTempPath(), "IP Addresses.txt")
+        File.Delete(lstrBook)
+        Using New ProgramRun.StandInSetup()
+            Dim lobjPlayer As New Player(
+                Menu("mntUserIpAddress_Click"),
+                Function(m)
+                    Dim lfrmList As frmListIPAddress = Open(Of frmListIPAddress)()
+                    If lfrmList Is Nothing Then Return False
+                    lfrmList.cmdAdd.PerformClick()
+                    Return True
+                End Function,
+                Function(m)
+                    Dim lfrmMaintain As frmMaintainIPAddress = Open(Of frmMaintainIPAddress)()
+                    If lfrmMaintain Is Nothing Then Return False
+                    Dim lstrBoxes As String() = {"txtIP11", "txtIP12", "txtIP13", "txtIP14", "txtIP21", "txtIP22", "txtIP23", "txtIP24", "txtUser"}
+                    Dim lstrValues As String() = {"10", "1", "1", "1", "10", "1", "1", "9", "1001"}
+                    For lintBox As Integer = 0 To lstrBoxes.Length - 1
+                        Field(Of TextBox)(lfrmMaintain, lstrBoxes(lintBox)).Text = lstrValues(lintBox)
+                    Next
+                    Field(Of Button)(lfrmMaintain, "cmdSave").PerformClick()
+                    Return True
+                End Function,
+                Function(m)
+                    lobjListed = Rows(Open(Of frmListIPAddress)().ctlInheritedList)
+                    Open(Of frmListIPAddress)().Activate()
+                    Return True
+                End Function,
+                Menu("Export2Xls"),
+                Function(m) File.Exists(lstrBook))
+            Dim lblnExported As Boolean
+            lobjPlayer.Answer = Function(f)
+                                    If Not TypeOf f Is ExportData.frmExport Then Return False
+                                    If Not lblnExported Then
+                                        lblnExported = True
+                                        Field(Of RadioButton)(f, "rbExcel").Checked = True
+                                        Field(Of Button)(f, "btnExport").PerformClick()
+                                    End If
+                                    Return True
+                                End Function
+            ProgramRun.LogIn("DEMO", "demo123", False, AddressOf lobjPlayer.Tick)
+            If lobjPlayer.Failure IsNot Nothing Then Throw lobjPlayer.Failure
+            Assert.Contains("IP Address updated successfully!", String.Join(" ", lobjPlayer.Messages))
+        End Using
+        Dim lstrRow As String = Assert.Single(lobjListed)
+        Assert.Contains("10.1.1.1" & vbTab & "10.1.1.9", lstrRow)
+        Assert.Contains("10.1.1.1" & vbTab & "10.1.1.9", File.ReadAllText(lstrBook))
+        Assert.Contains("DEMO", File.ReadAllLines(lstrBook)(0))
+    End Sub
+
+End Class

@@ -48,6 +48,8 @@ Namespace DataForStocks
                                           Optional ByVal pblnSecure As Boolean = False, _
                                           Optional ByVal pobjDelegate As [Delegate] = Nothing, _
                                           Optional ByVal pblnIsOrderBook As Boolean = False, Optional ByVal pstrOrderNumber As String = "") As String
+            ' A request with no parameters of its own still carries the two slots that the request fills.
+            If pstrParameters Is Nothing AndAlso pstrValues Is Nothing Then pstrParameters = New String(1) {} : pstrValues = New String(1) {}
             If pstrParameters.Length <> pstrValues.Length Then Return "1|Parameter size mismatch|0"
 
             Dim lobjHelper As HTTPHelper = MyHTTPRequest.NewRequest(ConnectionParameters, pstrServlet, pstrParameters, pstrValues, _

@@ -1,6 +1,6 @@
 // The requests of the main program's report and administration screens: the user audit report
-// (every login kept with its session), and the records that the administration pages keep on the
-// server (IP address ranges ...): each record is the fields the page sent, under the page's own
+// (every login kept with its session), a user's account at each depository, and the records that the
+// administration pages keep on the server (IP address ranges ...): each record is the fields the page sent, under the page's own
 // names, kept in memory, listed, fetched back for editing, changed and deleted.
 using System;
 using System.Collections.Generic;
@@ -22,12 +22,20 @@ namespace TradingServer
         readonly Dictionary<string, Kept> kept = new Dictionary<string, Kept>();
         /// <summary>The logins: login id | session | client address | machine | time | user id.</summary>
         readonly List<string[]> audit = new List<string[]>();
+        /// <summary>The depositories (id, name) the server knows.</summary>
+        static readonly string[][] Depositories = { new[] { "1", "NSDL" }, new[] { "2", "CDSL" } };
+        /// <summary>The depository accounts by depository id and back-office id: account number and DP system.</summary>
+        readonly Dictionary<string, string[]> dpAccounts = new Dictionary<string, string[]>();
 
         partial void AddReportAndAdminServlets()
         {
             var login = servlets["UrlLogin"];
             servlets["UrlLogin"] = r => Audited(r, login(r));
             servlets["/UserManager/UserAuditReport"] = AuditReport;
+            servlets[UserDPBean.URL_LIST_DP] = r => r.Session == null ? Failed + "|Not logged in"
+                : string.Join("~", new[] { Ok + "||" + Depositories.Length }.Concat(Depositories.Select(d => string.Join("|", d))));
+            servlets[UserDPBean.URL_PRE_EDIT_DP] = DPAccount;
+            servlets[UserDPBean.URL_EDIT_DP] = SaveDPAccount;
 
             Keep(UserConstants.URL_LIST_I_P_ADDRESS, UserConstants.URL_ADD_I_P_ADDRESS, UserConstants.URL_EDIT_I_P_ADDRESS,
                 UserConstants.URL_PRE_EDIT_I_P_ADDRESS, UserConstants.URL_DELETE_I_P_ADDRESS, UserConstants.PARAMIPADDRESSID);
@@ -60,6 +68,31 @@ namespace TradingServer
                                 .Select(a => string.Join("|", a[0], a[1], a[2], a[3], a[4], a[5], a[6], "", "", a[4], "", ""));
                 return string.Join("~", new[] { Ok + "|" }.Concat(rows));
             }
+        }
+
+        // A user's account at a depository: status | message | account number | DP system.
+        string DPAccount(Request r)
+        {
+            if (r.Session == null) return Failed + "|Not logged in";
+            lock (dpAccounts)
+                return dpAccounts.TryGetValue(r.Named(UserDPBean.f_DpId) + "|" + r.Named(UserBean.f_BackOfficeId).Trim(), out var account)
+                    ? Ok + "||" + account[0] + "|" + account[1]
+                    : Failed + "|No DP account of " + r.Named(UserBean.f_BackOfficeId).Trim() + " at this depository";
+        }
+
+        // Adds or changes the account; a new one needs its number and a known depository and user.
+        string SaveDPAccount(Request r)
+        {
+            if (r.Session == null) return Failed + "|Not logged in";
+            string dp = r.Named(UserDPBean.f_DpId), user = r.Named(UserBean.f_BackOfficeId).Trim(), number = r.Named(UserDPBean.DPAccountNumber).Trim();
+            if (!Depositories.Any(d => d[0] == dp)) return Failed + "|Unknown depository " + dp;
+            if (user.Length == 0) return Failed + "|No back office id given";
+            lock (dpAccounts)
+            {
+                if (number.Length == 0 && !dpAccounts.ContainsKey(dp + "|" + user)) return Failed + "|No DP account number given";
+                dpAccounts[dp + "|" + user] = new[] { number, r.Named(UserDPBean.DPSystem) };
+            }
+            return Ok + "|DP account of " + user + " saved";
         }
 
         /// <summary>

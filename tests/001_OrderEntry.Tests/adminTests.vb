@@ -163,4 +163,36 @@ Public Class adminTests
         Assert.Contains("DEMO", File.ReadAllLines(lstrBook)(0))
     End Sub
 
+    ' A user's account at a depository, saved through the DP account window, is read back from the
+    ' server by its "get account number" button.
+    <Fact>
+    Public Sub ADPAccountSavedIsReadBackFromTheServer()
+        Dim lstrRead As String = Nothing
+        Using New ProgramRun.StandInSetup()
+            Dim lobjPlayer As New Player(
+                Menu("MaintainDPAccountToolStripMenuItem_Click"),
+                Function(m)
+                    Dim lfrmDP As frmDPAccount = Open(Of frmDPAccount)()
+                    If lfrmDP Is Nothing Then Return False
+                    Field(Of TextBox)(lfrmDP, "txtBackOfficeId").Text = "DEMO"
+                    Field(Of ComboBox)(lfrmDP, "cmbDPs").SelectedIndex = 1
+                    Field(Of ComboBox)(lfrmDP, "cboDPSystem").SelectedIndex = 0
+                    Field(Of TextBox)(lfrmDP, "txtDPAccountNumber").Text = "IN300001"
+                    Field(Of Button)(lfrmDP, "btnAction").PerformClick()
+                    Return True
+                End Function,
+                Function(m)
+                    Dim lfrmDP As frmDPAccount = Open(Of frmDPAccount)()
+                    Field(Of TextBox)(lfrmDP, "txtDPAccountNumber").Text = ""
+                    Field(Of Button)(lfrmDP, "btnGetAccNo").PerformClick()
+                    lstrRead = Field(Of TextBox)(lfrmDP, "txtDPAccountNumber").Text
+                    Return True
+                End Function)
+            ProgramRun.LogIn("DEMO", "demo123", False, AddressOf lobjPlayer.Tick)
+            If lobjPlayer.Failure IsNot Nothing Then Throw lobjPlayer.Failure
+            Assert.Contains("DP account of DEMO saved", String.Join(" ", lobjPlayer.Messages))
+        End Using
+        Assert.Equal("IN300001", lstrRead)
+    End Sub
+
 End Class

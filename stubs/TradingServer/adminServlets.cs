@@ -34,6 +34,7 @@ namespace TradingServer
             servlets["/UserManager/UserAuditReport"] = AuditReport;
             servlets[UserDPBean.URL_LIST_DP] = r => r.Session == null ? Failed + "|Not logged in"
                 : string.Join("~", new[] { Ok + "||" + Depositories.Length }.Concat(Depositories.Select(d => string.Join("|", d))));
+            servlets[ListRightLimits.SERVELET_NAME_LIST_RIGHT_LIMITS] = ListRightsLimits;
             servlets[UserDPBean.URL_PRE_EDIT_DP] = DPAccount;
             servlets[UserDPBean.URL_EDIT_DP] = SaveDPAccount;
 
@@ -67,6 +68,22 @@ namespace TradingServer
                                             && day(a[4].Substring(0, 11)) >= from && day(a[4].Substring(0, 11)) <= to)
                                 .Select(a => string.Join("|", a[0], a[1], a[2], a[3], a[4], a[5], a[6], "", "", a[4], "", ""));
                 return string.Join("~", new[] { Ok + "|" }.Concat(rows));
+            }
+        }
+
+        // The rights limits kept (Admin.cs) whose fields match every non-empty value the filter sent
+        // under the same name; each row its id and its fields.
+        string ListRightsLimits(Request r)
+        {
+            if (r.Session == null) return Failed + "|Not logged in";
+            var filter = r.Fields.Where(f => f.Key.Length > 0 && f.Value.Length > 0).ToList();
+            lock (rightsLimits)
+            {
+                var rows = rightsLimits.Select((fields, i) => new { fields, id = i + 1 })
+                    .Where(x => filter.All(f => !x.fields.Any(g => g.Key == f.Key) || x.fields.Any(g => g.Key == f.Key && g.Value == f.Value)))
+                    .Select(x => new[] { x.id.ToString() }.Concat(x.fields.Select(f => f.Value)).ToArray()).ToList();
+                var columns = new[] { RightsLimits.RLID }.Concat(rightsLimits.Count > 0 ? rightsLimits[0].Select(f => f.Key) : new string[0]).ToArray();
+                return List(columns, new string('S', columns.Length), rows);
             }
         }
 

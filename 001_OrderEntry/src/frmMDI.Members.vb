@@ -628,15 +628,24 @@ Partial Public Class frmMDI
     Private mobjNetPosition As Object
     Private mobjUserDetails As Object
     Private mblnNetPosition_TradeWise As Boolean
-    Private CashORFO As Object
-    Private Key_TimeStamp As Object
-    Private gstrSocketConnectionDelimiter As String
-    Private DerivativeORFO As Object
-    Private Key_MBPUpdate As Object
+    ''' <summary>The exchange of a new order when no scrip is chosen: the user's default exchange.</summary>
+    Private ReadOnly Property CashORFO As String
+        Get
+            Return gstrDefaultExchange
+        End Get
+    End Property
+    Private Key_TimeStamp As String = Constants.General.NA_VALUE
+    Private gstrSocketConnectionDelimiter As String = "^"
+    Private ReadOnly Property DerivativeORFO As String
+        Get
+            Return gstrDefaultExchange
+        End Get
+    End Property
+    Private Key_MBPUpdate As String = Constants.General.NA_VALUE
     Private gstrNSEFON001 As String
     Private gstrNSEExchangeId As String
     Private objOrderType As Object
-    Private NewOrderMsg As Object
+    Private NewOrderMsg As String = String.Empty
     Private dicDynamicFormCollection As Object
     Private gblnGetKeysOrderBook As Boolean
     Private gblnGetKeysTradeBook As Boolean

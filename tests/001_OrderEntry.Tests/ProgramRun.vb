@@ -78,6 +78,10 @@ Public NotInheritable Class ProgramRun
     ''' was refused, the login's exit is pressed. Returns the texts read.
     ''' </summary>
     Public Shared Function LogIn(ByVal pstrLoginId As String, ByVal pstrPassword As String, ByVal pblnRefused As Boolean, Optional ByVal pobjJob As Func(Of frmMDI, List(Of String), Boolean) = Nothing) As List(Of String)
+        ' The windows an earlier run left open (hidden books refuse to close) are gone in a new process.
+        For Each lobjForm As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            lobjForm.Dispose()
+        Next
         Dim lobjTexts As New List(Of String)
         Dim lblnPressed, lblnShown As Boolean
         Dim lobjMain As frmMDI = Nothing
@@ -113,6 +117,8 @@ Public NotInheritable Class ProgramRun
                 End If
             End Sub
         lobjTimer.Start()
+        ' Each run starts as the program's own process does: without the books an earlier run's login made.
+        큕.Globals.gfrmOrders = Nothing : 큕.Globals.gfrmTrades = Nothing : 큕.Globals.gfrmNetPosition = Nothing
         Try
             GetType(frmLogin).Assembly.EntryPoint.Invoke(Nothing, Nothing)
         Finally

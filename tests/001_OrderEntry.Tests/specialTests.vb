@@ -1,0 +1,92 @@
+Imports System.Net
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports Xunit
+
+''' <summary>
+''' The special order screens, summaries and logs of the main window, run from the logged-in
+''' program against the stand-in trading server: each job is reached through the handler that the
+''' ribbon's menu event calls, and its window is filled and its buttons pressed as the user does.
+''' </summary>
+Public Class specialTests
+
+    ''' <summary>
+    ''' A job as steps, each tried on the program's thread after a tick (outside the timer, whose
+    ''' tick does not come again while it runs) until it returns True. A message that opens over
+    ''' the program meanwhile is read (its texts go to the texts of the run) and answered Yes or OK.
+    ''' </summary>
+    Private Shared Function Steps(ByVal ParamArray pobjSteps() As Func(Of frmMDI, Boolean)) As Func(Of frmMDI, List(Of String), Boolean)
+        Dim lintStep As Integer = 0
+        Dim lblnBusy As Boolean
+        Return Function(main, texts)
+                   Dim lobjModal As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.Modal)
+                   If lobjModal IsNot Nothing Then
+                       texts.Add(String.Join(" ", ProgramRun.Texts(lobjModal)))
+                       Dim lobjButtons As List(Of Button) = ProgramRun.Buttons(lobjModal).ToList()
+                       Dim lobjAnswer As Button = lobjButtons.FirstOrDefault(Function(b) b.Text = "&Yes" OrElse b.Text = "&OK")
+                       If lobjAnswer Is Nothing Then lobjModal.Close() Else lobjAnswer.PerformClick()
+                       Return False
+                   End If
+                   If lblnBusy Then Return False
+                   If lintStep >= pobjSteps.Length Then Return True
+                   lblnBusy = True
+                   main.BeginInvoke(New System.Action(Sub()
+                                                   Try
+                                                       If pobjSteps(lintStep)(main) Then lintStep += 1
+                                                   Finally
+                                                       lblnBusy = False
+                                                   End Try
+                                               End Sub))
+                   Return False
+               End Function
+    End Function
+
+    ''' <summary>Calls the main window's handler of a menu event, as the ribbon does.</summary>
+    Private Shared Function Menu(ByVal pstrHandler As String) As Func(Of frmMDI, Boolean)
+        Return Function(main)
+                   GetType(frmMDI).GetMethod(pstrHandler, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic, Nothing, Type.EmptyTypes, Nothing).Invoke(main, Nothing)
+                   Return True
+               End Function
+    End Function
+
+    ''' <summary>The open window of the type, or Nothing.</summary>
+    Private Shared Function Open(Of T As Form)() As T
+        Return Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
+    End Function
+
+    ''' <summary>
+    ''' Posts a request to the stand-in server in the logged-in user's session, as another
+    ''' terminal of the user would (the orders a summary then lists).
+    ''' </summary>
+    Private Shared Function Post(ByVal pstrServlet As String, ByVal ParamArray pstrFields() As String) As String
+        Using lobjClient As New WebClient()
+            Dim lobjForm As New Specialized.NameValueCollection()
+            For lintIndex As Integer = 0 To pstrFields.Length - 1 Step 2
+                lobjForm.Add(pstrFields(lintIndex), pstrFields(lintIndex + 1))
+            Next
+            lobjForm.Add("key", 큕.Globals.gobjLoginDetails.LoginKeyValue)
+            Return Text.Encoding.UTF8.GetString(lobjClient.UploadValues("http://" & HTTPRequestHelper.HTTPHelper.ServerCurrent & pstrServlet, lobjForm))
+        End Using
+    End Function
+
+    ' Bulk upload: two orders typed into the sheet are sent in one upload; the server places both
+    ' and its answer, shown to the user, names its order numbers.
+    <Fact>
+    Public Sub ABulkUploadPlacesEveryOrderOfTheSheet()
+        Using New ProgramRun.StandInSetup()
+            Dim lobjTexts As List(Of String) = ProgramRun.LogIn("DEMO", "demo123", False, Steps(
+                Menu("mntUploadBulkOrder_Click"),
+                Function(main)
+                    Dim lobjSheet As frmUploadBulkOrders = Open(Of frmUploadBulkOrders)()
+                    If lobjSheet Is Nothing Then Return False
+                    lobjSheet.grdOrders.Rows.Add("NSE", "1", "22", "ACC", "BUY", "10", "100.50", "DEMO")
+                    lobjSheet.grdOrders.Rows.Add("NSE", "1", "22", "ACC", "SELL", "4", "100.50", "DEMO")
+                    lobjSheet.btnUpload.PerformClick()
+                    Return True
+                End Function))
+            Assert.Contains(lobjTexts, Function(t) t.Contains("2 orders placed: 1001, 1002"))
+            Assert.Contains("6|4", Post(Constants.OrderConstants.URL_LIST_ORDER).Split("~"c).Select(Function(r) String.Join("|", r.Split("|"c).Skip(9).Take(2))))
+        End Using
+    End Sub
+
+End Class

@@ -1282,12 +1282,13 @@ Partial Public Class frmListOrders
     Private cmbAccount As New GUI.cmpCombobox
 #End Region
 
-#Region "Load"
+#Region "New"
     ''' <summary>
-    ''' The status and book type choices from their tables, the first (all) chosen; the login shows
-    ''' the book once hidden, so they are there before it is opened.
+    ''' The status and book type choices from their tables, the first (all) chosen, from the start:
+    ''' the book can be listed before it has loaded.
     ''' </summary>
-    Private Sub frmListOrders_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+    Public Sub New()
+        InitializeComponent()
         cmbStatus.Items.Clear()
         For lintRow As Integer = 0 To mStrStatus.GetUpperBound(0)
             cmbStatus.Items.Add(mStrStatus(lintRow, 1))

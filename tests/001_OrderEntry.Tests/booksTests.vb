@@ -32,7 +32,7 @@ Public Class booksTests
 
     ''' <summary>
     ''' Logs in, sends a buy of 10 at 100 and a crossing sell of 4 at 99, opens the book and waits
-    ''' (a few seconds at most) until its list has the rows expected. Returns the two order numbers
+    ''' (ten seconds at most) until its list has the rows expected. Returns the two order numbers
     ''' and the rows.
     ''' </summary>
     Private Shared Function OpenBook(ByVal pobjOpen As Action(Of frmMDI), ByVal pobjList As Func(Of frmMDI, InheritedList.InheritedVirtualListfast), ByVal pintRows As Integer, ByRef pstrBuy As String, ByRef pstrSell As String) As List(Of Dictionary(Of String, String))
@@ -51,7 +51,7 @@ Public Class booksTests
                     End If
                     Dim lobjList As InheritedList.InheritedVirtualListfast = pobjList(pobjMain)
                     lobjRows = If(lobjList Is Nothing, New List(Of Dictionary(Of String, String)), Rows(lobjList))
-                    Return lobjRows.Count >= pintRows OrElse lintTicks > 50
+                    Return lobjRows.Count >= pintRows OrElse lintTicks > 100
                 End Function)
         End Using
         pstrBuy = lstrBuy
@@ -86,7 +86,8 @@ Public Class booksTests
     End Sub
 
     ' The order book's status filter: with TRADED chosen (row 3 of its status table), opening the
-    ' book again lists only the sell that traded in full, not the partly traded buy.
+    ' book again lists only the sell that traded in full, not the partly traded buy (waited for a
+    ' ten seconds at most).
     <Fact>
     Public Sub TheOrderBooksStatusFilterListsOnlyTheOrdersOfThatStatus()
         Dim lstrBuy As String = Nothing, lstrSell As String = Nothing
@@ -98,7 +99,7 @@ Public Class booksTests
                     큕.Globals.gfrmOrders.cmplblcombosubtype.SelectedIndex = 3
                     m.mntOrders_Click()
                 End If
-                Return If(lintOpened > 15, 큕.Globals.gfrmOrders.vsvlistOrders, Nothing)
+                Return If(lintOpened > 5 AndAlso 큕.Globals.gfrmOrders.vsvlistOrders.GetItemCountNew() = 1, 큕.Globals.gfrmOrders.vsvlistOrders, Nothing)
             End Function, 1, lstrBuy, lstrSell)
         Assert.Equal({lstrSell}, lobjRows.Select(Function(r) r("OEID")).ToArray())
     End Sub

@@ -15,7 +15,7 @@ Public Class oentryTests
     Private NotInheritable Class User
         Public ReadOnly Messages As New List(Of String)
         Public ReadOnly Steps As New List(Of Func(Of frmMDI, Boolean))
-        Private mintStep As Integer
+        Private mintStep, mintTicks As Integer
 
         Public Function Tick(ByVal pobjMain As frmMDI, ByVal pobjTexts As List(Of String)) As Boolean
             Dim lobjBox As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.Modal)
@@ -24,7 +24,9 @@ Public Class oentryTests
                 ProgramRun.Buttons(lobjBox).First().PerformClick()
                 Return False
             End If
-            If mintStep < Steps.Count AndAlso Steps(mintStep)(pobjMain) Then mintStep += 1
+            mintTicks += 1
+            ' A step that waits more than ten seconds gives up, so that a broken job fails quickly.
+            If mintStep < Steps.Count AndAlso (Steps(mintStep)(pobjMain) OrElse mintTicks > 100) Then mintStep += 1 : mintTicks = 0
             Return mintStep >= Steps.Count
         End Function
 
@@ -101,7 +103,14 @@ Public Class oentryTests
     End Function
 
     ''' <summary>A futures contract in the masters beside the program (token 35001, lot 50).</summary>
-    Private Shared Sub AddContract()
+    Private Shared Function AddContract() As Func(Of frmMDI, Boolean)
+        Return Function(m)
+                   AddContractToMasters()
+                   Return True
+               End Function
+    End Function
+
+    Private Shared Sub AddContractToMasters()
         Dim lobjConnection As Finisar.SQLite.SQLiteConnection = Nothing
         Utilities.LocalDbUtility.OpenDatabase(lobjConnection, Constants.General.DATABASE_MASTERS)
         Using lobjCommand As Finisar.SQLite.SQLiteCommand = lobjConnection.CreateCommand()
@@ -111,7 +120,31 @@ Public Class oentryTests
             lobjCommand.ExecuteNonQuery()
         End Using
         lobjConnection.Close()
+        ' The program opens the masters afresh and finds the contract.
+        If Utilities.UtilitiesHelper.UtilityScript.MastersConnection IsNot Nothing Then Utilities.UtilitiesHelper.UtilityScript.MastersConnection.Close()
+        Utilities.UtilitiesHelper.UtilityScript.MastersConnection = Nothing
     End Sub
+
+    ''' <summary>
+    ''' Opens the order window in edit mode on the order the server numbered, as the order book's
+    ''' modify does (its exchange, market, side, scrip, quantity, price, numbers and client), types
+    ''' the new quantity and price and presses the row's order button.
+    ''' </summary>
+    Private Shared Function ModifyCashOrder(ByVal pstrOrderNumber As String, ByVal pstrQuantity As String, ByVal pstrPrice As String) As Func(Of frmMDI, Boolean)
+        Return Function(m)
+                   Dim lobjWindow As frmFloatingOrder = Application.OpenForms.OfType(Of frmFloatingOrder)().First()
+                   Dim lobjOrder As New OrderEntry.CashOrderInfo With {.Exchange = Constants.General.EX_NSE, .Market = Constants.General.MKT_EQUITY,
+                       .BuySellIndicator = Constants.General.BUY, .Symbol = "ACME", .Volume = "10", .Price = "100", .BookType = Constants.General.ORDER_TYPE_LIMIT,
+                       .OrderNumber = pstrOrderNumber, .OrderId = pstrOrderNumber, .BackOfficeId = "DEMO", .Mode = OrderEntry.OrderMode.Modify}
+                   lobjWindow.EditOrder(lobjOrder)
+                   lobjWindow.Visible = True
+                   Dim lobjRow As OrderEntry.BuySellCashControl = CashRow()
+                   lobjRow.QTY.Text = pstrQuantity
+                   lobjRow.PRC.Text = pstrPrice
+                   lobjRow.BeginInvoke(New System.Action(AddressOf lobjRow.btnSaveOrder.PerformClick))
+                   Return True
+               End Function
+    End Function
 
     ''' <summary>
     ''' Runs the program with the user; the order windows, which only hide when closed, go with the
@@ -119,7 +152,6 @@ Public Class oentryTests
     ''' </summary>
     Private Shared Function Run(ByVal pobjUser As User) As List(Of String)
         Using New ProgramRun.StandInSetup()
-            AddContract()
             ProgramRun.LogIn("DEMO", "demo123", False, AddressOf pobjUser.Tick)
         End Using
         For Each lobjWindow As frmFloatingOrder In Application.OpenForms.OfType(Of frmFloatingOrder)().ToList()
@@ -182,9 +214,20 @@ Public Class oentryTests
     <Fact>
     Public Sub AFuturesBuyOrderIsAcceptedWithTheServersOrderNumber()
         Dim lobjUser As New User()
-        lobjUser.Steps.AddRange({Menu("mntBuyFNO_Click"), FuturesOrder("ACME", "50", "1010"), lobjUser.Shown(1)})
+        lobjUser.Steps.AddRange({AddContract(), Menu("mntBuyFNO_Click"), FuturesOrder("ACME", "50", "1010"), lobjUser.Shown(1)})
         Dim lobjMessages As List(Of String) = Run(lobjUser)
         Assert.Contains(": 1001", lobjMessages(0))
+    End Sub
+
+    ' Modify from the order book: the order window in edit mode sends the new quantity and price
+    ' of the order the server numbered, and the server confirms the change of that order.
+    <Fact>
+    Public Sub AnOrderModifiedFromTheOrderBookIsChangedOnTheServer()
+        Dim lobjUser As New User()
+        lobjUser.Steps.AddRange({Menu("mntBuy_Click"), CashOrder("ACME", "10", "100"), lobjUser.Shown(1), ModifyCashOrder("1001", "20", "99"), lobjUser.Shown(2)})
+        Dim lobjMessages As List(Of String) = Run(lobjUser)
+        Assert.Contains(": 1001", lobjMessages(0))
+        Assert.Contains(Constants.General.BUY & " 20 @ 99 : 1001", lobjMessages(1))
     End Sub
 
 End Class

@@ -18,7 +18,7 @@ Namespace OrderEntry
 #Region "Class Variables"
 
         Private m_BusinessLogic As Utilities.BusinessLogic = gobjBusinessLogic
-        Private m_objCashOrderEntry As CashOrderEntry
+        Private m_objCashOrderEntry As New CashOrderEntry
         Private m_objOrderDetails As ChangedOrderDetails
         Private m_objOrderEntryControls(40) As Object
 

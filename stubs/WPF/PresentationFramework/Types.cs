@@ -21,6 +21,7 @@ namespace System.Windows
         public bool? ShowDialog() => throw Wpf.NotHere();
         public void Close() => throw Wpf.NotHere();
         public bool Activate() => throw Wpf.NotHere();
+        public bool IsActive => throw Wpf.NotHere();
     }
 
     public class Application : System.Windows.Threading.DispatcherObject

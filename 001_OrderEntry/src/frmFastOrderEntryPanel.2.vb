@@ -42,6 +42,7 @@ Partial Public Class frmFastOrderEntryPanel
 
     Public Sub New()
         InitializeComponent()
+        JoinDesignerControls()
         ' The starting pro flag comes from the global default, not from any saved per-order
         ' preference.
         PRO_CLIENT_INDICATOR = Globals.blnDefaultProIndicator

@@ -21,4 +21,22 @@ Partial Public Class frmFastOrderEntryPanel
         End If
     End Sub
 
+    ''' <summary>
+    ''' The designer makes the panel's controls under other names than its code reads them by: the
+    ''' client box, the order button and the order type list are the designer's; the choices it does
+    ''' not lay out (retain client, pro, delivery, client type, account, brokerage) stay at their
+    ''' defaults in controls of their own.
+    ''' </summary>
+    Private Sub JoinDesignerControls()
+        ctlBackOfficeId = BackOffice1
+        pnlBackOfficeId = Panel2
+        btnSend = AmendOrderbutton
+        cboBookType = cboLimitsUpOrDowan
+        pnlBookType = pnlLimit
+        lblBookType = lblLimit
+        chkRetainClient = New CheckBox : chkProClient = New CheckBox : chkDelivery = New CheckBox
+        pnlClientType = New Panel : cboClientType = New ComboBox : lblClientType = New Label
+        pnlPro = New Panel : CmpPanel5 = New Panel : lblAccount = New Label : btnBrokerageDetails = New GUI.cmpButton
+    End Sub
+
 End Class

@@ -665,7 +665,12 @@ Partial Public Class frmMDI
     Private objfrmOFSOrderEntry As frmOFS
     Private objDataSetARR As Object
     Private frmMultiLegOrderEntry As frmMultilegOrderEntryPanel
-    Private gblnFastOrderEntry As Boolean
+    ''' <summary>The user's fast order entry setting, kept with the other user settings in 퀿퀫.</summary>
+    Private ReadOnly Property gblnFastOrderEntry As Boolean
+        Get
+            Return 큕.퀭.퀿퀫
+        End Get
+    End Property
     Private frmFOFE As frmFastOrderEntryPanel
     Private objfrmCashFloatingOrder As frmFloatingOrder
     Private objfrmDerivativeFloatingOrder As frmFloatingOrder

@@ -230,4 +230,16 @@ Public Class oentryTests
         Assert.Contains(Constants.General.BUY & " 20 @ 99 : 1001", lobjMessages(1))
     End Sub
 
+    ' The rules of a change: a change to quantity zero is caught by the row's own check, and the
+    ' change of an order the server does not hold comes back with the server's reason.
+    <Fact>
+    Public Sub AChangeToZeroQuantityOrOfAnUnknownOrderIsRefused()
+        Dim lobjUser As New User()
+        lobjUser.Steps.AddRange({Menu("mntBuy_Click"), CashOrder("ACME", "10", "100"), lobjUser.Shown(1), ModifyCashOrder("1001", "0", "100"), lobjUser.Shown(2),
+                                 ModifyCashOrder("999", "20", "100"), lobjUser.Shown(3)})
+        Dim lobjMessages As List(Of String) = Run(lobjUser)
+        Assert.Contains(Constants.General.QUANTITY_ZERO_MSG, lobjMessages(1))
+        Assert.Contains("No open order 999", lobjMessages(2))
+    End Sub
+
 End Class

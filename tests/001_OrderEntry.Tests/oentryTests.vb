@@ -57,7 +57,7 @@ Public Class oentryTests
     ''' </summary>
     Private Shared Function CashOrder(ByVal pstrScrip As String, ByVal pstrQuantity As String, ByVal pstrPrice As String,
                                       Optional ByVal pstrType As String = Constants.General.ORDER_TYPE_LIMIT, Optional ByVal pstrTrigger As String = "",
-                                      Optional ByVal pstrDisclosed As String = "") As Func(Of frmMDI, Boolean)
+                                      Optional ByVal pstrDisclosed As String = "", Optional ByVal pstrClient As String = "DEMO") As Func(Of frmMDI, Boolean)
         Return Function(m)
                    Dim lobjRow As OrderEntry.BuySellCashControl = CashRow()
                    If lobjRow Is Nothing Then Return False
@@ -68,7 +68,7 @@ Public Class oentryTests
                    lobjRow.PRC.Text = pstrPrice
                    lobjRow.TRIGVAL.Text = pstrTrigger
                    lobjRow.txtDisclosedQuantity.Text = pstrDisclosed
-                   lobjRow.txtBackOffice.SetTxtBackOfficeId = "DEMO"
+                   lobjRow.txtBackOffice.SetTxtBackOfficeId = pstrClient
                    lobjRow.BeginInvoke(New System.Action(AddressOf lobjRow.btnSaveOrder.PerformClick))
                    Return True
                End Function
@@ -240,6 +240,19 @@ Public Class oentryTests
         Dim lobjMessages As List(Of String) = Run(lobjUser)
         Assert.Contains(Constants.General.QUANTITY_ZERO_MSG, lobjMessages(1))
         Assert.Contains("No open order 999", lobjMessages(2))
+    End Sub
+
+    ' The row's checks of what it sends: a price that is no number, and an order without the
+    ' client it is for, are refused by the row and not sent.
+    <Fact>
+    Public Sub APriceThatIsNoNumberOrAnOrderWithoutClientIsRefusedByTheRow()
+        Dim lobjUser As New User()
+        lobjUser.Steps.AddRange({Menu("mntBuy_Click"), CashOrder("ACME", "10", "1O0"), lobjUser.Shown(1),
+                                 CashOrder("ACME", "10", "100", pstrClient:=""), lobjUser.Shown(2), CashOrder("ACME", "10", "100"), lobjUser.Shown(3)})
+        Dim lobjMessages As List(Of String) = Run(lobjUser)
+        Assert.Contains(Constants.General.PRICE_ZERO_MSG, lobjMessages(0))
+        Assert.Contains(Constants.General.MSG_INVALID_BACKOFFICEID, lobjMessages(1))
+        Assert.Contains(": 1001", lobjMessages(2))
     End Sub
 
 End Class

@@ -147,4 +147,20 @@ Public Class sessionTests
         Assert.True(lblnOpenedByF6)
     End Sub
 
+    ' The exchange status window from the menu lists the status of each exchange and market as
+    ' the server keeps it.
+    <Fact>
+    Public Sub TheExchangeStatusListsEachExchangesMarkets()
+        Dim lobjUser As New User()
+        Dim lobjRows As New List(Of String)
+        lobjUser.Steps.AddRange({Menu("SPStatusToolStripMenuItem_Click"),
+            InWindow(Of frmStatus)(Sub(f) lobjRows.AddRange(f.ctlInheritedList.Items.Cast(Of ListViewItem)().Select(Function(i) String.Join(" ", i.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Skip(1).Select(Function(c) c.Text))))),
+            Function(m) lobjRows.Count > 0})
+        lobjUser.Run()
+        Assert.True(lobjUser.Finished)
+        Assert.Empty(lobjUser.Messages)
+        Assert.Equal(10, lobjRows.Count)
+        Assert.Contains(Constants.General.EX_NSE & " " & Constants.General.MKT_DERIVATIVE & " " & Constants.General.STATUS_OPEN, lobjRows)
+    End Sub
+
 End Class

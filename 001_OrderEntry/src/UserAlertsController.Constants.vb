@@ -74,10 +74,11 @@ Namespace Constants
 
     ''' <summary>
     ''' The market-by-price subscription key of an alert: the message kind, START_OF_CONTENT, then
-    ''' its fields joined by FIELD_SEPERATOR.
+    ''' its fields joined by FIELD_SEPERATOR, in the market-by-price key layout that
+    ''' GetMBPMessageString reads (market||token||exchange, as modMDI's GetMBPFormatKey writes it).
     ''' </summary>
     Friend NotInheritable Class MBPBean
         Public Const START_OF_CONTENT As String = ","
-        Public Const FIELD_SEPERATOR As String = "|"
+        Public Const FIELD_SEPERATOR As String = "||"
     End Class
 End Namespace

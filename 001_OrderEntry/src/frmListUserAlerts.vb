@@ -51,7 +51,7 @@ Public Class frmListUserAlerts
         SyncLock gobjUserAlertConnection
             Dim lobjCommand As SQLiteCommand = gobjUserAlertConnection.CreateCommand()
             lobjCommand.CommandText = Constants.UserAlertsController.SqliteListAlertsQuery
-            lobjCommand.Parameters.Add(New SQLiteParameter("@userId", gobjUtilityLoginDetails.UserId))
+            AddParameter(lobjCommand, "@userId", gobjUtilityLoginDetails.UserId)
             Using lobjReader As SQLiteDataReader = lobjCommand.ExecuteReader()
                 While lobjReader.Read()
                     Dim lobjItem As New ListViewItem(CStr(lobjReader(0)))
@@ -62,6 +62,14 @@ Public Class frmListUserAlerts
                 End While
             End Using
         End SyncLock
+    End Sub
+
+    ''' <summary>A parameter of the command, made by the command itself.</summary>
+    Private Shared Sub AddParameter(ByVal pobjCommand As SQLiteCommand, ByVal pstrName As String, ByVal pobjValue As Object)
+        Dim lobjParameter As Data.Common.DbParameter = pobjCommand.CreateParameter()
+        lobjParameter.ParameterName = pstrName
+        lobjParameter.Value = pobjValue
+        pobjCommand.Parameters.Add(lobjParameter)
     End Sub
 
     ''' <summary>
@@ -75,7 +83,7 @@ Public Class frmListUserAlerts
                     For Each lstrQuery As String In New String() {Constants.UserAlertsController.SqliteDeleteAlertDetailsQuery, Constants.UserAlertsController.SqliteDeleteAlertQuery}
                         Dim lobjCommand As SQLiteCommand = gobjUserAlertConnection.CreateCommand()
                         lobjCommand.CommandText = lstrQuery
-                        lobjCommand.Parameters.Add(New SQLiteParameter("@alertId", CLng(pstrAlertId)))
+                        AddParameter(lobjCommand, "@alertId", CLng(pstrAlertId))
                         lobjCommand.ExecuteNonQuery()
                     Next
                 End SyncLock

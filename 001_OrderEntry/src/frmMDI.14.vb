@@ -194,6 +194,10 @@ Partial Public Class frmMDI
 
                 Select Case pobjMessageArrivedEventArgs.MessageCode
 
+                    Case MessageIdentifiers.MESSAGE_MARKET_BY_PRICE_TEXT
+                        MBPMessageReceived(pobjMessageArrivedEventArgs)
+                        QueuePositionData(pobjMessageArrivedEventArgs)
+
                     Case MessageIdentifiers.MESSAGE_OPEN_INTEREST_TEXT
 
                         Dim lstr61Msg As String

@@ -491,12 +491,18 @@ Partial Public Class frmMDI
     End Sub
     Private ExWm_Seperator As Object
     Private gobjConsolidatedMBP As Object
-    Private gobjMWIndicesAlerts As Object
+    ''' <summary>The alerts controller that the login made: the feed's prices and indices reach its alerts.</summary>
+    Private ReadOnly Property gobjMWIndicesAlerts As UserAlertsController
+        Get
+            Return gobjUserAlertController
+        End Get
+    End Property
     Private clsMWItem As Object
     Private gobjEnqueueMessage As Object
     Private gobjIndicesById As Object
     Private Foreign_Market_Index As Object
-    Private FO_Market_wise_Price_Band_Identifier As Object
+    ''' <summary>The start of the derivatives' market-wise price band lines, which the feed handler drops; its text is not in the tree.</summary>
+    Private Const FO_Market_wise_Price_Band_Identifier As String = "FO_Market_wise_Price_Band_Identifier"
     Private gblnLowBandwidth As Boolean
     Private gblnCDSEMode As Boolean
     Private gobjListMBPBuySell_APP_DEFINED As Object

@@ -281,9 +281,8 @@ Partial Class frmOrderSlicing
 
     Friend Const SECONDS_SUFFIX As String = "SECONDS_SUFFIX"
 
-    Friend NotInheritable Class TokenDictionary
-        Public Const Keys As String = "Keys"
-    End Class
+    ''' <summary>The scrips whose market picture the slicing window follows (TokenColl); no slicing in this run adds one.</summary>
+    Friend Shared ReadOnly TokenDictionary As New Dictionary(Of String, String)
 
     Friend WithEvents txtDelay As New GUI.cmpTextbox
 

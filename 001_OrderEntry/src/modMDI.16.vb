@@ -102,6 +102,19 @@ Partial Module modMDI
             End While
             gfrmMDIMain.EndInvoke(objResult)
         Else
+            ' The pop-up is a WPF window; where WPF can't be made (Mono) it is skipped and the
+            ' scrip is still shown in the market watch.
+            Try
+                ShowAlertWindow(pobjUserAlertNotification)
+            Catch ex As Exception
+                Logger.WriteLog("ShowAlert: no alert window: " & ex.Message)
+            End Try
+            ' False moves to the scrip in the market watch without selecting its row.
+            SelectScripInMW(pobjUserAlertNotification.Key, False)
+        End If
+    End Sub
+
+    Private Sub ShowAlertWindow(ByVal pobjUserAlertNotification As UserAlertHitNotification)
             Dim objAlertWindow As New CommonDialog.Alert.AlertWindow(pobjUserAlertNotification.LastHitAt.ToLongTimeString(), _
                                                                      pobjUserAlertNotification.NoOfTimesHit, _
                                                                      pobjUserAlertNotification.TotalCount, _
@@ -115,9 +128,6 @@ Partial Module modMDI
             AddHandler objAlertWindow.OnDeleteAlert, AddressOf OnDeleteAlert
             AddHandler objAlertWindow.OnOpenScriptdetails, AddressOf SelectScripInMW
             objAlertWindow.Show()
-            ' False moves to the scrip in the market watch without selecting its row.
-            SelectScripInMW(pobjUserAlertNotification.Key, False)
-        End If
     End Sub
 
     ''' <summary>

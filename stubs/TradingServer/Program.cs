@@ -366,11 +366,11 @@ namespace TradingServer
                 string code = parts[0].Trim().ToUpperInvariant();
                 int first = code == "OPEN" || code == "CLOSE" ? 4 : 3;
                 if (!code.StartsWith("OPEN") && !code.StartsWith("CLOSE")) continue;
-                var scrips = parts.Skip(first).SelectMany(p => p.Split('~', ',')).Where(p => p.Trim().Length > 0).Select(Scrip).ToList();
+                var scrips = parts.Skip(first).SelectMany(p => p.Split('~', ',')).Where(p => p.Trim().Length > 0).Select(code.EndsWith("MBP") ? (Func<string, string>)PictureScrip : Scrip).ToList();
                 lock (session)
                 {
                     if (code.StartsWith("CLOSE")) { if (scrips.Count == 0) session.Scrips.Clear(); scrips.ForEach(s => session.Scrips.Remove(s)); }
-                    else foreach (var s in scrips) if (session.Scrips.Add(s)) session.Feed.Enqueue(Touchline(s.Split('|')[0], s.Split('|')[1]));
+                    else foreach (var s in scrips) if (session.Scrips.Add(s)) session.Feed.Enqueue(s.StartsWith("MBP|") ? MarketPicture(s) : Touchline(s.Split('|')[0], s.Split('|')[1]));
                 }
             }
             lock (session)
@@ -394,8 +394,11 @@ namespace TradingServer
             lock (sessions)
                 foreach (var s in sessions)
                     lock (s)
+                    {
                         if (s.Scrips.Contains(exchange + "|" + token) || s.Scrips.Contains("|" + token))
                             s.Feed.Enqueue(line = line ?? Touchline(exchange, token));
+                        foreach (var picture in s.Scrips.Where(k => k.StartsWith("MBP|" + exchange + "|" + token + "|")).ToList()) s.Feed.Enqueue(MarketPicture(picture));
+                    }
         }
 
         // Message 61: code | time | exchange | market | token | nse token | zalvitro token | volume |

@@ -21,11 +21,14 @@ Public NotInheritable Class ProgramRun
 
         Private ReadOnly mobjServer As Process
         Private ReadOnly mobjAdded As New List(Of String)
+        ''' <summary>The stand-in server's port.</summary>
+        Public ReadOnly Port As Integer
 
         Public Sub New()
             Dim lobjListener As New TcpListener(IPAddress.Loopback, 0)
             lobjListener.Start()
             Dim lintPort As Integer = CType(lobjListener.LocalEndpoint, IPEndPoint).Port
+            Port = lintPort
             lobjListener.Stop()
             Dim lstrHere As String = Path.GetDirectoryName(GetType(ProgramRun).Assembly.Location)
             mobjServer = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(lstrHere, "TradingServer.exe") & """ " & lintPort & " DEMO:demo123") With {.UseShellExecute = False})
@@ -38,7 +41,7 @@ Public NotInheritable Class ProgramRun
                     Threading.Thread.Sleep(100)
                 End Try
             Next
-            For Each lstrFile As String In {"settings.txt", "ports.txt", "DATABASE_MASTERS.db", "DATABASE_SCREENS.db", "DATABASE_USER_SCREEN_FIELDS.db", Path.Combine("1", "KeyMapping.db"), Path.Combine("2", "KeyMapping.db")}
+            For Each lstrFile As String In {"settings.txt", "ports.txt", "DATABASE_MASTERS.db", "DATABASE_SCREENS.db", "DATABASE_USER_SCREEN_FIELDS.db", "DATABASE_USER_ALERTS.db", Path.Combine("1", "KeyMapping.db"), Path.Combine("2", "KeyMapping.db")}
                 Dim lstrTarget As String = Path.Combine(Application.StartupPath, lstrFile)
                 If File.Exists(lstrTarget) AndAlso Path.GetFullPath(lstrTarget) = Path.GetFullPath(Path.Combine(lstrHere, lstrFile)) Then Continue For
                 If Not Directory.Exists(Path.GetDirectoryName(lstrTarget)) Then mobjAdded.Add(Path.GetDirectoryName(lstrTarget))
@@ -117,6 +120,8 @@ Public NotInheritable Class ProgramRun
             GetType(frmLogin).Assembly.EntryPoint.Invoke(Nothing, Nothing)
         Finally
             lobjTimer.Dispose()
+            ' The windows the run left open (the books hide themselves when closed) end with it, as with the program's process.
+            For Each lobjLeft As Form In Application.OpenForms.Cast(Of Form)().ToList() : lobjLeft.Dispose() : Next
         End Try
         Return lobjTexts
     End Function

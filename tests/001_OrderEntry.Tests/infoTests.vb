@@ -1,0 +1,70 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports Xunit
+
+''' <summary>
+''' The market information jobs of the main window (statistics, alerts), each run from the handler
+''' the ribbon calls, against the stand-in trading server; then the rules the alerts rest on.
+''' </summary>
+Public Class infoTests
+
+    ''' <summary>Calls the main window's handler of a menu item, as the ribbon does.</summary>
+    Private Shared Sub Menu(ByVal pobjMain As frmMDI, ByVal pstrHandler As String)
+        GetType(frmMDI).GetMethod(pstrHandler, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public, Nothing, Type.EmptyTypes, Nothing).Invoke(pobjMain, Nothing)
+    End Sub
+
+    ' The user's alert (the last price of NSE equity token 500 at or above 101) stands in the
+    ' user's alerts database that the login opens; the alert details of the menu list it.
+    <Fact>
+    Public Sub TheAlertDetailsListTheUsersAlerts()
+        Using lobjSetup As New ProgramRun.StandInSetup()
+            Dim lstrFolder As String = Path.Combine(Application.StartupPath, "1001")
+            Directory.CreateDirectory(lstrFolder)
+            File.Copy(Path.Combine(Application.StartupPath, "DATABASE_USER_ALERTS.db"), Path.Combine(lstrFolder, "DATABASE_USER_ALERTS.db"), True)
+            Using lobjConnection As New Finisar.SQLite.SQLiteConnection("Data Source=" & Path.Combine(lstrFolder, "DATABASE_USER_ALERTS.db") & ";New=False")
+                lobjConnection.Open()
+                Dim lobjCommand As Finisar.SQLite.SQLiteCommand = lobjConnection.CreateCommand()
+                lobjCommand.CommandText = "INSERT INTO UserAlert VALUES (7, 1001, 2, 1, '500', '-1', '-1', 'ACME', '', 1, 0, '" & DateTime.Now.AddDays(1).ToString("yyyy-MM-dd HH:mm:ss") & "', 'breakout');" &
+                    "INSERT INTO UserAlertDetail (UADUAID, UADPRICETYPE, UADTYPE, UADVALUETYPE, UADVALUE, UADCOUNT) VALUES (7, 1, 1, 1, 1010000, 0)"
+                lobjCommand.ExecuteNonQuery()
+            End Using
+            Dim lobjRows As New List(Of String)
+            ProgramRun.LogIn("DEMO", "demo123", False,
+                Function(pobjMain, pobjTexts)
+                    Menu(pobjMain, "mntUserAlertDetails_Click")
+                    Dim lobjList As frmListUserAlerts = Application.OpenForms.OfType(Of frmListUserAlerts)().First()
+                    For Each lobjItem As ListViewItem In lobjList.lvwAlerts.Items
+                        lobjRows.Add(String.Join("|", lobjItem.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(s) s.Text)))
+                    Next
+                    lobjList.cmdClose.PerformClick()
+                    Return True
+                End Function)
+            Assert.Equal(1, lobjRows.Count)
+            Assert.StartsWith("7|", lobjRows(0))
+            Assert.Contains("|500|ACME|", lobjRows(0))
+        End Using
+    End Sub
+
+    ' A last price alert (at or above 101, twice at most, 60 seconds apart) hits when the market
+    ' picture of its scrip crosses the price, not below it, not for another scrip, and not again
+    ' within its interval.
+    <Fact>
+    Public Sub APriceAlertHitsWhenItsScripCrossesThePriceOncePerInterval()
+        Dim lobjAlert As New UserAlert With {.AlertId = 7, .ExchangeId = 2, .MarketId = 1, .Token = 500, .Count = 2, .Interval = 60, .Symbol = "ACME"}
+        lobjAlert.UserAlertDetails.Add(New UserAlertDetails With {.AlertID = 7, .PriceType = Constants.UserAlertDetailBean.PRICETYPE_LTP_VALUE,
+                                       .Type = Constants.UserAlertDetailBean.TYPE_GREATER_EQUAL_VALUE, .ValueType = 1, .Value = 1010000})
+        Dim lobjThread As New UserAlertThread(lobjAlert)
+        Dim lobjHits As New List(Of String)
+        AddHandler lobjThread.AlertHit, Sub(pstrId, pstrPriceType, pstrType, pstrValueType, pstrValue, pstrValueHit, pstrCount, pstrTimes, pstrLast, pstrRemarks, pstrKey, pstrSymbol) lobjHits.Add(pstrValueHit & "/" & pstrTimes)
+        Dim lstrKey As String = lobjAlert.ToString()
+        Dim Picture As Func(Of String, String, String) = Function(pstrToken, pstrLast) "60|10:00:00|2|1|" & pstrToken & "|" & pstrToken & "|" & pstrToken & "|10|" & pstrLast & "|+|0|0|10"
+        lobjThread.CheckValues(lstrKey, Picture("500", "100.95"))
+        lobjThread.CheckValues("60#2#1#501", Picture("501", "150.00"))
+        Assert.Empty(lobjHits)
+        lobjThread.CheckValues(lstrKey, Picture("500", "101.00"))
+        lobjThread.CheckValues(lstrKey, Picture("500", "102.50"))
+        Assert.Equal({"1010000/1"}, lobjHits)
+        Assert.Equal(1, lobjAlert.UserAlertDetails(0).NoOfTimesHit)
+    End Sub
+
+End Class

@@ -22,21 +22,18 @@ namespace TradingServer
         readonly Dictionary<string, Kept> kept = new Dictionary<string, Kept>();
         /// <summary>The logins: login id | session | client address | machine | time | user id.</summary>
         readonly List<string[]> audit = new List<string[]>();
-        /// <summary>The depositories (id, name) the server knows.</summary>
+        /// <summary>The depositories and banks (id, name) the server knows.</summary>
         static readonly string[][] Depositories = { new[] { "1", "NSDL" }, new[] { "2", "CDSL" } };
-        /// <summary>The depository accounts by depository id and back-office id: account number and DP system.</summary>
-        readonly Dictionary<string, string[]> dpAccounts = new Dictionary<string, string[]>();
+        static readonly string[][] Banks = { new[] { "1", "First Bank" }, new[] { "2", "Second Bank" } };
 
         partial void AddReportAndAdminServlets()
         {
             var login = servlets["UrlLogin"];
             servlets["UrlLogin"] = r => Audited(r, login(r));
             servlets["/UserManager/UserAuditReport"] = AuditReport;
-            servlets[UserDPBean.URL_LIST_DP] = r => r.Session == null ? Failed + "|Not logged in"
-                : string.Join("~", new[] { Ok + "||" + Depositories.Length }.Concat(Depositories.Select(d => string.Join("|", d))));
             servlets[ListRightLimits.SERVELET_NAME_LIST_RIGHT_LIMITS] = ListRightsLimits;
-            servlets[UserDPBean.URL_PRE_EDIT_DP] = DPAccount;
-            servlets[UserDPBean.URL_EDIT_DP] = SaveDPAccount;
+            Accounts(UserDPBean.URL_LIST_DP, UserDPBean.URL_PRE_EDIT_DP, UserDPBean.URL_EDIT_DP, Depositories, UserDPBean.f_DpId, UserDPBean.DPAccountNumber, UserDPBean.DPSystem);
+            Accounts(UserBankBean.URL_LIST_BANK, UserBankBean.URL_PRE_EDIT_BANK, UserBankBean.URL_EDIT_BANK, Banks, UserBankBean.f_BnkId, UserBankBean.BankAccountNumber, null);
 
             Keep(UserConstants.URL_LIST_I_P_ADDRESS, UserConstants.URL_ADD_I_P_ADDRESS, UserConstants.URL_EDIT_I_P_ADDRESS,
                 UserConstants.URL_PRE_EDIT_I_P_ADDRESS, UserConstants.URL_DELETE_I_P_ADDRESS, UserConstants.PARAMIPADDRESSID);
@@ -87,29 +84,38 @@ namespace TradingServer
             }
         }
 
-        // A user's account at a depository: status | message | account number | DP system.
-        string DPAccount(Request r)
+        /// <summary>
+        /// Registers the requests of a user's accounts at depositories or banks: the list of the
+        /// institutions (status | message | count, then id | name), a user's account at one
+        /// (status | message | number | the other field) and its saving; a new account needs its
+        /// number, a known institution and a user.
+        /// </summary>
+        void Accounts(string list, string fetch, string save, string[][] institutions, string idField, string numberField, string otherField)
         {
-            if (r.Session == null) return Failed + "|Not logged in";
-            lock (dpAccounts)
-                return dpAccounts.TryGetValue(r.Named(UserDPBean.f_DpId) + "|" + r.Named(UserBean.f_BackOfficeId).Trim(), out var account)
-                    ? Ok + "||" + account[0] + "|" + account[1]
-                    : Failed + "|No DP account of " + r.Named(UserBean.f_BackOfficeId).Trim() + " at this depository";
-        }
-
-        // Adds or changes the account; a new one needs its number and a known depository and user.
-        string SaveDPAccount(Request r)
-        {
-            if (r.Session == null) return Failed + "|Not logged in";
-            string dp = r.Named(UserDPBean.f_DpId), user = r.Named(UserBean.f_BackOfficeId).Trim(), number = r.Named(UserDPBean.DPAccountNumber).Trim();
-            if (!Depositories.Any(d => d[0] == dp)) return Failed + "|Unknown depository " + dp;
-            if (user.Length == 0) return Failed + "|No back office id given";
-            lock (dpAccounts)
+            var accounts = new Dictionary<string, string[]>();
+            Func<Request, string> key = r => r.Named(idField) + "|" + r.Named(UserBean.f_BackOfficeId).Trim();
+            servlets[list] = r => r.Session == null ? Failed + "|Not logged in"
+                : string.Join("~", new[] { Ok + "||" + institutions.Length }.Concat(institutions.Select(d => string.Join("|", d))));
+            servlets[fetch] = r =>
             {
-                if (number.Length == 0 && !dpAccounts.ContainsKey(dp + "|" + user)) return Failed + "|No DP account number given";
-                dpAccounts[dp + "|" + user] = new[] { number, r.Named(UserDPBean.DPSystem) };
-            }
-            return Ok + "|DP account of " + user + " saved";
+                if (r.Session == null) return Failed + "|Not logged in";
+                lock (accounts)
+                    return accounts.TryGetValue(key(r), out var account) ? Ok + "||" + account[0] + "|" + account[1]
+                        : Failed + "|No account of " + r.Named(UserBean.f_BackOfficeId).Trim() + " there";
+            };
+            servlets[save] = r =>
+            {
+                if (r.Session == null) return Failed + "|Not logged in";
+                string user = r.Named(UserBean.f_BackOfficeId).Trim(), number = r.Named(numberField).Trim();
+                if (!institutions.Any(d => d[0] == r.Named(idField))) return Failed + "|Unknown " + idField + " " + r.Named(idField);
+                if (user.Length == 0) return Failed + "|No back office id given";
+                lock (accounts)
+                {
+                    if (number.Length == 0 && !accounts.ContainsKey(key(r))) return Failed + "|No account number given";
+                    accounts[key(r)] = new[] { number, otherField == null ? "" : r.Named(otherField) };
+                }
+                return Ok + "|Account of " + user + " saved";
+            };
         }
 
         /// <summary>

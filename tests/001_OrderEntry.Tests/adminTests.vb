@@ -1,3 +1,4 @@
+Imports System.Data
 Imports System.IO
 Imports System.Reflection
 Imports System.Windows.Forms
@@ -95,16 +96,18 @@ Public Class adminTests
                     If lfrmReport Is Nothing Then Return False
                     Field(Of TextBox)(lfrmReport, "txtLoginId").Text = "demo"
                     Field(Of Button)(lfrmReport, "Cmpbtnview").PerformClick()
+                    ' The rows of the table the viewer's grid is bound to (Mono's grid makes its rows late).
                     Dim lobjGrid As DataGridView = Field(Of Control)(lfrmReport, "ReportViewer1").Controls.OfType(Of DataGridView)().First()
-                    For Each lobjRow As DataGridViewRow In lobjGrid.Rows
-                        lobjShown.Add(String.Join("|", lobjRow.Cells.Cast(Of DataGridViewCell)().Select(Function(c) Convert.ToString(c.Value))))
+                    For Each lobjRow As DataRow In DirectCast(lobjGrid.DataSource, DataTable).Rows
+                        lobjShown.Add(String.Join("|", lobjRow.ItemArray.Select(Function(c) Convert.ToString(c))))
                     Next
                     Return True
                 End Function)
             ProgramRun.LogIn("DEMO", "demo123", False, AddressOf lobjPlayer.Tick)
             If lobjPlayer.Failure IsNot Nothing Then Throw lobjPlayer.Failure
         End Using
-        Dim lstrShown As String = Assert.Single(lobjShown)
+        Assert.True(lobjShown.Count = 1, String.Join(" ; ", lobjShown))
+        Dim lstrShown As String = lobjShown(0)
         Assert.StartsWith("DEMO,1001," & Constants.UserBean.USER_TYPE_NORMAL, lstrShown)
         Assert.Contains(큕.Globals.gobjLoginDetails.LoginKeyValue, lstrShown)
     End Sub
@@ -163,36 +166,39 @@ Public Class adminTests
         Assert.Contains("DEMO", File.ReadAllLines(lstrBook)(0))
     End Sub
 
-    ' A user's account at a depository, saved through the DP account window, is read back from the
-    ' server by its "get account number" button.
-    <Fact>
-    Public Sub ADPAccountSavedIsReadBackFromTheServer()
+    ' A user's account at a depository or a bank, saved through its window, is read back from the
+    ' server by the window's "get account number" button.
+    <Theory>
+    <InlineData("MaintainDPAccountToolStripMenuItem_Click", GetType(frmDPAccount), "cmbDPs", "txtDPAccountNumber", "IN300001")>
+    <InlineData("MaintainBankAccountToolStripMenuItem_Click", GetType(frmBankAccount), "cmbBanks", "txtBankAccountNumber", "0012345678")>
+    Public Sub AnAccountSavedIsReadBackFromTheServer(ByVal pstrHandler As String, ByVal pobjWindow As Type, ByVal pstrInstitutions As String, ByVal pstrNumber As String, ByVal pstrAccount As String)
         Dim lstrRead As String = Nothing
+        Dim lobjWindow As Func(Of Form) = Function() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.GetType() Is pobjWindow)
         Using New ProgramRun.StandInSetup()
             Dim lobjPlayer As New Player(
-                Menu("MaintainDPAccountToolStripMenuItem_Click"),
+                Menu(pstrHandler),
                 Function(m)
-                    Dim lfrmDP As frmDPAccount = Open(Of frmDPAccount)()
-                    If lfrmDP Is Nothing Then Return False
-                    Field(Of TextBox)(lfrmDP, "txtBackOfficeId").Text = "DEMO"
-                    Field(Of ComboBox)(lfrmDP, "cmbDPs").SelectedIndex = 1
-                    Field(Of ComboBox)(lfrmDP, "cboDPSystem").SelectedIndex = 0
-                    Field(Of TextBox)(lfrmDP, "txtDPAccountNumber").Text = "IN300001"
-                    Field(Of Button)(lfrmDP, "btnAction").PerformClick()
+                    Dim lfrmAccount As Form = lobjWindow()
+                    If lfrmAccount Is Nothing Then Return False
+                    Field(Of TextBox)(lfrmAccount, "txtBackOfficeId").Text = "DEMO"
+                    Field(Of ComboBox)(lfrmAccount, pstrInstitutions).SelectedIndex = 1
+                    If pobjWindow Is GetType(frmDPAccount) Then Field(Of ComboBox)(lfrmAccount, "cboDPSystem").SelectedIndex = 0
+                    Field(Of TextBox)(lfrmAccount, pstrNumber).Text = pstrAccount
+                    Field(Of Button)(lfrmAccount, "btnAction").PerformClick()
                     Return True
                 End Function,
                 Function(m)
-                    Dim lfrmDP As frmDPAccount = Open(Of frmDPAccount)()
-                    Field(Of TextBox)(lfrmDP, "txtDPAccountNumber").Text = ""
-                    Field(Of Button)(lfrmDP, "btnGetAccNo").PerformClick()
-                    lstrRead = Field(Of TextBox)(lfrmDP, "txtDPAccountNumber").Text
+                    Dim lfrmAccount As Form = lobjWindow()
+                    Field(Of TextBox)(lfrmAccount, pstrNumber).Text = ""
+                    Field(Of Button)(lfrmAccount, "btnGetAccNo").PerformClick()
+                    lstrRead = Field(Of TextBox)(lfrmAccount, pstrNumber).Text
                     Return True
                 End Function)
             ProgramRun.LogIn("DEMO", "demo123", False, AddressOf lobjPlayer.Tick)
             If lobjPlayer.Failure IsNot Nothing Then Throw lobjPlayer.Failure
-            Assert.Contains("DP account of DEMO saved", String.Join(" ", lobjPlayer.Messages))
+            Assert.Contains("Account of DEMO saved", String.Join(" ", lobjPlayer.Messages))
         End Using
-        Assert.Equal("IN300001", lstrRead)
+        Assert.Equal(pstrAccount, lstrRead)
     End Sub
 
 End Class

@@ -12,19 +12,19 @@ Partial Public Class frmListBankTransactions
     Friend WithEvents cmbTrnsStatus As New GUI.cmpCombobox
     Friend WithEvents cmbUserIds As New GUI.cmpCombobox
     Friend WithEvents cmpCombobox3 As New GUI.cmpCombobox
-    Friend WithEvents cmpLabel1 As New GUI.cmpLabel
+    Friend WithEvents cmpLabel1 As System.Windows.Forms.Label
     Friend WithEvents cmpPanel10 As New GUI.cmpPanel
     Friend WithEvents cmpPanel11 As New TableLayoutPanel
     Friend WithEvents cmpPanel14 As New GUI.cmpPanel
     Friend WithEvents cmpPanel3 As New GUI.cmpPanel
     Friend WithEvents cmpTextbox8 As New GUI.cmpLabel
     Friend WithEvents grdList As New InheritedList.InheritedVirtualListfast
-    Friend WithEvents Label1 As New GUI.cmpLabel
+    Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents lblGrossAmount As New GUI.cmpLabel
     Friend WithEvents lblGrossQuantity As New GUI.cmpLabel
     Friend WithEvents lblHoldingCount As New GUI.cmpLabel
     Friend WithEvents lblNetQuantity As New GUI.cmpLabel
-    Friend WithEvents lblSortingInfo As New GUI.cmpLabel
+    Friend WithEvents lblSortingInfo As System.Windows.Forms.Label
     Friend WithEvents lblStatus As New GUI.cmpLabel
     Friend WithEvents lblTrnsStatus As New GUI.cmpLabel
     Friend WithEvents lvBankTrans As New InheritedList.InheritedVirtualListfast

@@ -1,5 +1,5 @@
 // The requests of the main program's report and administration screens: the user audit report
-// (every login kept with its session), a user's account at each depository, and the records that the
+// (every login kept with its session), the roles and the actions each allows or refuses, a user's account at each depository, and the records that the
 // administration pages keep on the server (IP address ranges ...): each record is the fields the page sent, under the page's own
 // names, kept in memory, listed, fetched back for editing, changed and deleted.
 using System;
@@ -25,6 +25,17 @@ namespace TradingServer
         /// <summary>The depositories and banks (id, name) the server knows.</summary>
         static readonly string[][] Depositories = { new[] { "1", "NSDL" }, new[] { "2", "CDSL" } };
         static readonly string[][] Banks = { new[] { "1", "First Bank" }, new[] { "2", "Second Bank" } };
+        /// <summary>The actions (id, name) a role can allow or refuse.</summary>
+        static readonly string[][] Actions = { new[] { "1", "Place orders" }, new[] { "2", "Modify orders" }, new[] { "3", "Cancel orders" }, new[] { "4", "View reports" } };
+        /// <summary>A role: id, name, creator, and its actions (role-action id, action id, grant: 0 allowed, 1 refused).</summary>
+        class Role
+        {
+            public long Id;
+            public string Name, CreatedBy;
+            public List<string[]> Actions = new List<string[]>();
+        }
+        readonly List<Role> roles = new List<Role>();
+        long lastRoleAction;
 
         partial void AddReportAndAdminServlets()
         {
@@ -32,6 +43,16 @@ namespace TradingServer
             servlets["UrlLogin"] = r => Audited(r, login(r));
             servlets["/UserManager/UserAuditReport"] = AuditReport;
             servlets[ListRightLimits.SERVELET_NAME_LIST_RIGHT_LIMITS] = ListRightsLimits;
+            servlets[ActionBean.SERVLET_GET_ACTIONS] = r => r.Session == null ? Failed + "|Not logged in"
+                : Ok + "|~" + string.Join("|", Actions.Select(a => a[0])) + "~" + string.Join("|", Actions.Select(a => a[1]));
+            servlets[RoleBean.SERVLET_LIST_ROLES] = ListRoles;
+            servlets[RoleActionBean.SERVLET_GET_ROLE_DETAILS] = RoleDetails;
+            servlets[RoleActionBean.SERVLET_ADD_ROLE] = servlets[RoleActionBean.SERVLET_EDIT_ROLE] = SaveRole;
+            servlets[RoleActionBean.SERVLET_DELETE_ROLE] = r =>
+            {
+                if (r.Session == null) return Failed + "|Not logged in";
+                lock (roles) return roles.RemoveAll(x => x.Id.ToString() == r.Named(RoleBean.f_Id)) > 0 ? Ok + "|Role deleted" : Failed + "|No role " + r.Named(RoleBean.f_Id);
+            };
             Accounts(UserDPBean.URL_LIST_DP, UserDPBean.URL_PRE_EDIT_DP, UserDPBean.URL_EDIT_DP, Depositories, UserDPBean.f_DpId, UserDPBean.DPAccountNumber, UserDPBean.DPSystem);
             Accounts(UserBankBean.URL_LIST_BANK, UserBankBean.URL_PRE_EDIT_BANK, UserBankBean.URL_EDIT_BANK, Banks, UserBankBean.f_BnkId, UserBankBean.BankAccountNumber, null);
 
@@ -81,6 +102,60 @@ namespace TradingServer
                     .Select(x => new[] { x.id.ToString() }.Concat(x.fields.Select(f => f.Value)).ToArray()).ToList();
                 var columns = new[] { RightsLimits.RLID }.Concat(rightsLimits.Count > 0 ? rightsLimits[0].Select(f => f.Key) : new string[0]).ToArray();
                 return List(columns, new string('S', columns.Length), rows);
+            }
+        }
+
+        // The roles whose name holds the text sent: status | message | count, then the ids in one
+        // record and the names in the next.
+        string ListRoles(Request r)
+        {
+            if (r.Session == null) return Failed + "|Not logged in";
+            string text = r.Named(AccesscontrolConstants.PARAMROLENAME).Trim();
+            lock (roles)
+            {
+                var found = roles.Where(x => x.Name.IndexOf(text, StringComparison.OrdinalIgnoreCase) >= 0).ToList();
+                return Ok + "||" + found.Count + "~" + string.Join("|", found.Select(x => x.Id)) + "~" + string.Join("|", found.Select(x => x.Name));
+            }
+        }
+
+        // A role's actions, one record each (role-action id | action id | grant | row state), then
+        // its row state and creator.
+        string RoleDetails(Request r)
+        {
+            if (r.Session == null) return Failed + "|Not logged in";
+            lock (roles)
+            {
+                var role = roles.FirstOrDefault(x => x.Id.ToString() == r.Named(RoleBean.f_Id));
+                if (role == null) return Failed + "|No role " + r.Named(RoleBean.f_Id);
+                return string.Join("~", new[] { Ok + "||" + role.Actions.Count }.Concat(role.Actions.Select(a => string.Join("|", a[0], a[1], a[2], "0"))).Concat(new[] { "0|" + role.CreatedBy }));
+            }
+        }
+
+        // Adds a role (no id sent) or replaces the one of the id, with the actions numbered
+        // 0 .. ROW_COUNT - 1 (acid<n>, grant<n>); a role needs a name and known actions.
+        string SaveRole(Request r)
+        {
+            if (r.Session == null) return Failed + "|Not logged in";
+            string name = r.Named(RoleBean.f_Name).Trim();
+            if (name.Length == 0) return Failed + "|A role needs a name";
+            int.TryParse(r.Named(AccesscontrolConstants.PARAMROWCOUNT), out int count);
+            var actions = new List<string[]>();
+            for (int i = 0; i < count; i++)
+            {
+                string action = r.Named(RoleActionBean.f_AcId + i), grant = r.Named(RoleActionBean.f_Grant + i);
+                if (!Actions.Any(a => a[0] == action)) return Failed + "|Unknown action " + action;
+                actions.Add(new[] { "", action, grant == "1" ? "1" : "0" });
+            }
+            lock (roles)
+            {
+                var role = roles.FirstOrDefault(x => x.Id.ToString() == r.Named(RoleBean.f_Id));
+                if (role == null && r.Named(RoleBean.f_Id).Length > 0) return Failed + "|No role " + r.Named(RoleBean.f_Id);
+                if (roles.Any(x => x != role && x.Name.Equals(name, StringComparison.OrdinalIgnoreCase))) return Failed + "|A role " + name + " exists";
+                if (role == null) roles.Add(role = new Role { Id = roles.Count == 0 ? 1 : roles.Max(x => x.Id) + 1, CreatedBy = r.Session.LoginId });
+                role.Name = name;
+                foreach (var a in actions) a[0] = (++lastRoleAction).ToString();
+                role.Actions = actions;
+                return Ok + "|Role " + name + " saved";
             }
         }
 

@@ -201,4 +201,34 @@ Public Class adminTests
         Assert.Equal(pstrAccount, lstrRead)
     End Sub
 
+    ' A role added through the roles window with the actions it allows is found again by its name.
+    <Fact>
+    Public Sub ARoleAddedIsFoundByItsName()
+        Dim lobjFound As List(Of String) = Nothing
+        Using New ProgramRun.StandInSetup()
+            Dim lobjPlayer As New Player(
+                Menu("mntRolesAndActions_Click"),
+                Function(m)
+                    Dim lfrmRoles As frmUserRoles = Open(Of frmUserRoles)()
+                    If lfrmRoles Is Nothing Then Return False
+                    Field(Of Button)(lfrmRoles, "btnAddRole").PerformClick()
+                    Field(Of TextBox)(lfrmRoles, "txtRoleName").Text = "Dealers"
+                    Field(Of Button)(lfrmRoles, "btnAddAllowActions").PerformClick()
+                    Field(Of Button)(lfrmRoles, "btnSaveRoleActions").PerformClick()
+                    Return True
+                End Function,
+                Function(m)
+                    Dim lfrmRoles As frmUserRoles = Open(Of frmUserRoles)()
+                    Field(Of TextBox)(lfrmRoles, "txtRole").Text = "deal"
+                    Field(Of Button)(lfrmRoles, "btnFindRoles").PerformClick()
+                    lobjFound = Field(Of ListView)(lfrmRoles, "lstRoles").Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToList()
+                    Return True
+                End Function)
+            ProgramRun.LogIn("DEMO", "demo123", False, AddressOf lobjPlayer.Tick)
+            If lobjPlayer.Failure IsNot Nothing Then Throw lobjPlayer.Failure
+            Assert.Contains("Role Dealers saved", String.Join(" ", lobjPlayer.Messages))
+        End Using
+        Assert.Equal({"Dealers"}, lobjFound)
+    End Sub
+
 End Class

@@ -1,5 +1,5 @@
 // The requests of the main program's report and administration screens: the user audit report
-// (every login kept with its session), a user's account at each depository, and the records that the
+// (every login kept with its session), the roles and the actions each allows or refuses, a user's account at each depository, and the records that the
 // administration pages keep on the server (IP address ranges ...): each record is the fields the page sent, under the page's own
 // names, kept in memory, listed, fetched back for editing, changed and deleted.
 using System;
@@ -22,21 +22,39 @@ namespace TradingServer
         readonly Dictionary<string, Kept> kept = new Dictionary<string, Kept>();
         /// <summary>The logins: login id | session | client address | machine | time | user id.</summary>
         readonly List<string[]> audit = new List<string[]>();
-        /// <summary>The depositories (id, name) the server knows.</summary>
+        /// <summary>The depositories and banks (id, name) the server knows.</summary>
         static readonly string[][] Depositories = { new[] { "1", "NSDL" }, new[] { "2", "CDSL" } };
-        /// <summary>The depository accounts by depository id and back-office id: account number and DP system.</summary>
-        readonly Dictionary<string, string[]> dpAccounts = new Dictionary<string, string[]>();
+        static readonly string[][] Banks = { new[] { "1", "First Bank" }, new[] { "2", "Second Bank" } };
+        /// <summary>The actions (id, name) a role can allow or refuse.</summary>
+        static readonly string[][] Actions = { new[] { "1", "Place orders" }, new[] { "2", "Modify orders" }, new[] { "3", "Cancel orders" }, new[] { "4", "View reports" } };
+        /// <summary>A role: id, name, creator, and its actions (role-action id, action id, grant: 0 allowed, 1 refused).</summary>
+        class Role
+        {
+            public long Id;
+            public string Name, CreatedBy;
+            public List<string[]> Actions = new List<string[]>();
+        }
+        readonly List<Role> roles = new List<Role>();
+        long lastRoleAction;
 
         partial void AddReportAndAdminServlets()
         {
             var login = servlets["UrlLogin"];
             servlets["UrlLogin"] = r => Audited(r, login(r));
             servlets["/UserManager/UserAuditReport"] = AuditReport;
-            servlets[UserDPBean.URL_LIST_DP] = r => r.Session == null ? Failed + "|Not logged in"
-                : string.Join("~", new[] { Ok + "||" + Depositories.Length }.Concat(Depositories.Select(d => string.Join("|", d))));
             servlets[ListRightLimits.SERVELET_NAME_LIST_RIGHT_LIMITS] = ListRightsLimits;
-            servlets[UserDPBean.URL_PRE_EDIT_DP] = DPAccount;
-            servlets[UserDPBean.URL_EDIT_DP] = SaveDPAccount;
+            servlets[ActionBean.SERVLET_GET_ACTIONS] = r => r.Session == null ? Failed + "|Not logged in"
+                : Ok + "|~" + string.Join("|", Actions.Select(a => a[0])) + "~" + string.Join("|", Actions.Select(a => a[1]));
+            servlets[RoleBean.SERVLET_LIST_ROLES] = ListRoles;
+            servlets[RoleActionBean.SERVLET_GET_ROLE_DETAILS] = RoleDetails;
+            servlets[RoleActionBean.SERVLET_ADD_ROLE] = servlets[RoleActionBean.SERVLET_EDIT_ROLE] = SaveRole;
+            servlets[RoleActionBean.SERVLET_DELETE_ROLE] = r =>
+            {
+                if (r.Session == null) return Failed + "|Not logged in";
+                lock (roles) return roles.RemoveAll(x => x.Id.ToString() == r.Named(RoleBean.f_Id)) > 0 ? Ok + "|Role deleted" : Failed + "|No role " + r.Named(RoleBean.f_Id);
+            };
+            Accounts(UserDPBean.URL_LIST_DP, UserDPBean.URL_PRE_EDIT_DP, UserDPBean.URL_EDIT_DP, Depositories, UserDPBean.f_DpId, UserDPBean.DPAccountNumber, UserDPBean.DPSystem);
+            Accounts(UserBankBean.URL_LIST_BANK, UserBankBean.URL_PRE_EDIT_BANK, UserBankBean.URL_EDIT_BANK, Banks, UserBankBean.f_BnkId, UserBankBean.BankAccountNumber, null);
 
             Keep(UserConstants.URL_LIST_I_P_ADDRESS, UserConstants.URL_ADD_I_P_ADDRESS, UserConstants.URL_EDIT_I_P_ADDRESS,
                 UserConstants.URL_PRE_EDIT_I_P_ADDRESS, UserConstants.URL_DELETE_I_P_ADDRESS, UserConstants.PARAMIPADDRESSID);
@@ -87,29 +105,92 @@ namespace TradingServer
             }
         }
 
-        // A user's account at a depository: status | message | account number | DP system.
-        string DPAccount(Request r)
+        // The roles whose name holds the text sent: status | message | count, then the ids in one
+        // record and the names in the next.
+        string ListRoles(Request r)
         {
             if (r.Session == null) return Failed + "|Not logged in";
-            lock (dpAccounts)
-                return dpAccounts.TryGetValue(r.Named(UserDPBean.f_DpId) + "|" + r.Named(UserBean.f_BackOfficeId).Trim(), out var account)
-                    ? Ok + "||" + account[0] + "|" + account[1]
-                    : Failed + "|No DP account of " + r.Named(UserBean.f_BackOfficeId).Trim() + " at this depository";
+            string text = r.Named(AccesscontrolConstants.PARAMROLENAME).Trim();
+            lock (roles)
+            {
+                var found = roles.Where(x => x.Name.IndexOf(text, StringComparison.OrdinalIgnoreCase) >= 0).ToList();
+                return Ok + "||" + found.Count + "~" + string.Join("|", found.Select(x => x.Id)) + "~" + string.Join("|", found.Select(x => x.Name));
+            }
         }
 
-        // Adds or changes the account; a new one needs its number and a known depository and user.
-        string SaveDPAccount(Request r)
+        // A role's actions, one record each (role-action id | action id | grant | row state), then
+        // its row state and creator.
+        string RoleDetails(Request r)
         {
             if (r.Session == null) return Failed + "|Not logged in";
-            string dp = r.Named(UserDPBean.f_DpId), user = r.Named(UserBean.f_BackOfficeId).Trim(), number = r.Named(UserDPBean.DPAccountNumber).Trim();
-            if (!Depositories.Any(d => d[0] == dp)) return Failed + "|Unknown depository " + dp;
-            if (user.Length == 0) return Failed + "|No back office id given";
-            lock (dpAccounts)
+            lock (roles)
             {
-                if (number.Length == 0 && !dpAccounts.ContainsKey(dp + "|" + user)) return Failed + "|No DP account number given";
-                dpAccounts[dp + "|" + user] = new[] { number, r.Named(UserDPBean.DPSystem) };
+                var role = roles.FirstOrDefault(x => x.Id.ToString() == r.Named(RoleBean.f_Id));
+                if (role == null) return Failed + "|No role " + r.Named(RoleBean.f_Id);
+                return string.Join("~", new[] { Ok + "||" + role.Actions.Count }.Concat(role.Actions.Select(a => string.Join("|", a[0], a[1], a[2], "0"))).Concat(new[] { "0|" + role.CreatedBy }));
             }
-            return Ok + "|DP account of " + user + " saved";
+        }
+
+        // Adds a role (no id sent) or replaces the one of the id, with the actions numbered
+        // 0 .. ROW_COUNT - 1 (acid<n>, grant<n>); a role needs a name and known actions.
+        string SaveRole(Request r)
+        {
+            if (r.Session == null) return Failed + "|Not logged in";
+            string name = r.Named(RoleBean.f_Name).Trim();
+            if (name.Length == 0) return Failed + "|A role needs a name";
+            int.TryParse(r.Named(AccesscontrolConstants.PARAMROWCOUNT), out int count);
+            var actions = new List<string[]>();
+            for (int i = 0; i < count; i++)
+            {
+                string action = r.Named(RoleActionBean.f_AcId + i), grant = r.Named(RoleActionBean.f_Grant + i);
+                if (!Actions.Any(a => a[0] == action)) return Failed + "|Unknown action " + action;
+                actions.Add(new[] { "", action, grant == "1" ? "1" : "0" });
+            }
+            lock (roles)
+            {
+                var role = roles.FirstOrDefault(x => x.Id.ToString() == r.Named(RoleBean.f_Id));
+                if (role == null && r.Named(RoleBean.f_Id).Length > 0) return Failed + "|No role " + r.Named(RoleBean.f_Id);
+                if (roles.Any(x => x != role && x.Name.Equals(name, StringComparison.OrdinalIgnoreCase))) return Failed + "|A role " + name + " exists";
+                if (role == null) roles.Add(role = new Role { Id = roles.Count == 0 ? 1 : roles.Max(x => x.Id) + 1, CreatedBy = r.Session.LoginId });
+                role.Name = name;
+                foreach (var a in actions) a[0] = (++lastRoleAction).ToString();
+                role.Actions = actions;
+                return Ok + "|Role " + name + " saved";
+            }
+        }
+
+        /// <summary>
+        /// Registers the requests of a user's accounts at depositories or banks: the list of the
+        /// institutions (status | message | count, then id | name), a user's account at one
+        /// (status | message | number | the other field) and its saving; a new account needs its
+        /// number, a known institution and a user.
+        /// </summary>
+        void Accounts(string list, string fetch, string save, string[][] institutions, string idField, string numberField, string otherField)
+        {
+            var accounts = new Dictionary<string, string[]>();
+            Func<Request, string> key = r => r.Named(idField) + "|" + r.Named(UserBean.f_BackOfficeId).Trim();
+            servlets[list] = r => r.Session == null ? Failed + "|Not logged in"
+                : string.Join("~", new[] { Ok + "||" + institutions.Length }.Concat(institutions.Select(d => string.Join("|", d))));
+            servlets[fetch] = r =>
+            {
+                if (r.Session == null) return Failed + "|Not logged in";
+                lock (accounts)
+                    return accounts.TryGetValue(key(r), out var account) ? Ok + "||" + account[0] + "|" + account[1]
+                        : Failed + "|No account of " + r.Named(UserBean.f_BackOfficeId).Trim() + " there";
+            };
+            servlets[save] = r =>
+            {
+                if (r.Session == null) return Failed + "|Not logged in";
+                string user = r.Named(UserBean.f_BackOfficeId).Trim(), number = r.Named(numberField).Trim();
+                if (!institutions.Any(d => d[0] == r.Named(idField))) return Failed + "|Unknown " + idField + " " + r.Named(idField);
+                if (user.Length == 0) return Failed + "|No back office id given";
+                lock (accounts)
+                {
+                    if (number.Length == 0 && !accounts.ContainsKey(key(r))) return Failed + "|No account number given";
+                    accounts[key(r)] = new[] { number, otherField == null ? "" : r.Named(otherField) };
+                }
+                return Ok + "|Account of " + user + " saved";
+            };
         }
 
         /// <summary>

@@ -274,7 +274,7 @@ Partial Public Class frmMDI
     End Sub
 
     Public Sub OFS_Clicked()
-        If objOFS Is Nothing Then
+        If objOFS Is Nothing OrElse objOFS.IsDisposed Then
             objOFS = New frmOFS
             objOFS.MdiParent = Me
             RemoveHandler objOFS.OrderSent, AddressOf HideOrderEntryControl

@@ -78,10 +78,6 @@ Public NotInheritable Class ProgramRun
     ''' was refused, the login's exit is pressed. Returns the texts read.
     ''' </summary>
     Public Shared Function LogIn(ByVal pstrLoginId As String, ByVal pstrPassword As String, ByVal pblnRefused As Boolean, Optional ByVal pobjJob As Func(Of frmMDI, List(Of String), Boolean) = Nothing) As List(Of String)
-        ' The windows an earlier run left open (hidden books refuse to close) are gone in a new process.
-        For Each lobjForm As Form In Application.OpenForms.Cast(Of Form)().ToList()
-            lobjForm.Dispose()
-        Next
         Dim lobjTexts As New List(Of String)
         Dim lblnPressed, lblnShown As Boolean
         Dim lobjMain As frmMDI = Nothing
@@ -117,8 +113,16 @@ Public NotInheritable Class ProgramRun
                 End If
             End Sub
         lobjTimer.Start()
-        ' Each run starts as the program's own process does: without the books an earlier run's login made.
+        ' Each run starts as the program's own process does: without the windows and books an earlier
+        ' run left (hidden windows that refuse to close would stop the program's exit), logged out and
+        ' with its main window not closing.
+        For Each lobjForm As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            lobjForm.Dispose()
+        Next
         큕.Globals.gfrmOrders = Nothing : 큕.Globals.gfrmTrades = Nothing : 큕.Globals.gfrmNetPosition = Nothing
+        큕.Globals.FirstFloatingOrder = Nothing : 큕.Globals.SecondFloatingOrder = Nothing
+        If 큕.Globals.gobjLoginDetails IsNot Nothing Then 큕.Globals.gobjLoginDetails.LoginDone = False
+        gblnMDIClosing = False
         Try
             GetType(frmLogin).Assembly.EntryPoint.Invoke(Nothing, Nothing)
         Finally

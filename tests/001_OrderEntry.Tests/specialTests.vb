@@ -89,4 +89,53 @@ Public Class specialTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' A last step that looks, for a few ticks, for windows of the given types, and stores whether
+    ''' every one of them is open.
+    ''' </summary>
+    Private Shared Function AllOpen(ByVal pobjOpen As Action(Of Boolean), ByVal ParamArray pobjTypes() As Type) As Func(Of frmMDI, Boolean)
+        Dim lintTries As Integer = 0
+        Return Function(main)
+                   lintTries += 1
+                   Dim lblnOpen As Boolean = pobjTypes.All(Function(t) Application.OpenForms.Cast(Of Form)().Any(Function(f) f.Visible AndAlso t.IsInstanceOfType(f)))
+                   pobjOpen(lblnOpen)
+                   Return lblnOpen OrElse lintTries > 30
+               End Function
+    End Function
+
+    ' OFS: the bid window left with Cancel opens again from the menu (the main window kept the
+    ' closed window and only looked for it among the open ones).
+    <Fact>
+    Public Sub TheOFSWindowOpensAgainAfterItWasCancelled()
+        Dim lblnOpen As Boolean
+        Using New ProgramRun.StandInSetup()
+            ProgramRun.LogIn("DEMO", "demo123", False, Steps(
+                Menu("OFS_Clicked"),
+                Function(main)
+                    Dim lobjBid As frmOFS = Open(Of frmOFS)()
+                    If lobjBid Is Nothing Then Return False
+                    lobjBid.btnCancel.PerformClick()
+                    Return True
+                End Function,
+                Function(main) Open(Of frmOFS)() Is Nothing,
+                Menu("OFS_Clicked"),
+                AllOpen(Sub(b) lblnOpen = b, GetType(frmOFS))))
+        End Using
+        Assert.True(lblnOpen)
+    End Sub
+
+    ' The browser windows of the group (ELRANIX stocks, SLB market data) open from their menu
+    ' items: their designers read the browser's saved state from the window's resources.
+    <Fact>
+    Public Sub TheBrowserWindowsOpenFromTheirMenuItems()
+        Dim lblnOpen As Boolean
+        Using New ProgramRun.StandInSetup()
+            ProgramRun.LogIn("DEMO", "demo123", False, Steps(
+                Menu("ELRANIXStocksToolStripMenuItem_Click"),
+                Menu("mnuMySLBMktData_Click"),
+                AllOpen(Sub(b) lblnOpen = b, GetType(frmELRANIXStocks), GetType(frmSLBMarketData))))
+        End Using
+        Assert.True(lblnOpen)
+    End Sub
+
 End Class

@@ -19,10 +19,13 @@ Public Class ServerListForm
         Controls.Add(ctlList)
     End Sub
 
-    ''' <summary>Asks for the list again, with the names and values of the filter given.</summary>
+    ''' <summary>
+    ''' Asks for the list again, with the names and values of the filter given and the two last
+    ''' slots that the request routine fills with the session's key.
+    ''' </summary>
     Public Overridable Sub OpenReport(Optional ByVal pstrNames As String() = Nothing, Optional ByVal pstrValues As String() = Nothing)
         Try
-            Dim lstrReply As String = GetDataFromServer(mstrServlet, If(pstrNames, New String() {}), If(pstrValues, New String() {}))
+            Dim lstrReply As String = GetDataFromServer(mstrServlet, If(pstrNames, New String() {}).Concat({"", ""}).ToArray(), If(pstrValues, New String() {}).Concat({"", ""}).ToArray())
             ctlList.Items.Clear()
             ctlList.SetMessage(lstrReply)
         Catch ex As Exception

@@ -1,5 +1,6 @@
-// The requests of the main program's special order screens, summaries and logs: the order and
-// trade summary of the orders and trades the stand-in market holds. Kept in memory.
+// The requests of the main program's special order screens, summaries and logs: the bulk upload,
+// the order and trade summary and the activity log of the orders and trades the stand-in market
+// holds. Kept in memory.
 using System;
 using System.Collections.Generic;
 using System.Linq;
@@ -13,6 +14,7 @@ namespace TradingServer
         {
             servlets[OrderConstants.URL_ORDER_TRADE_SUMMARY] = OrderTradeSummary;
             servlets[OrderConstants.URL_UPLOAD_BULK_ORDERS] = UploadBulkOrders;
+            servlets[OrderConstants.URL_LIST_ACTIVITYLOG] = ActivityLog;
         }
 
         // Bulk upload: one order a line, "exchange,market,token,symbol,buy or sell,quantity,price,
@@ -82,6 +84,27 @@ namespace TradingServer
                 rows.Add(new[] { "Total", "", "", "", total[4], total[5], total[6], total[7], total[8] });
             }
             return List(new[] { "EXCH", "SYMBOL", "TOKEN", "BUY/SELL", "ORDERS", "ORDER QTY", "TRADED QTY", "PENDING QTY", "AVG PRICE" }, "SSSSNNNNN", rows);
+        }
+
+        // Activity log: what happened to each order of the user, oldest first: its entry, each of
+        // its trades and its cancellation; only the order asked for when an order number is sent.
+        string ActivityLog(Request r)
+        {
+            if (r.Session == null) return Failed + "|Not logged in";
+            string wanted = r.Named("OrderNo").Trim();
+            var orders = market.Orders(r.Session.UserId).Where(o => wanted.Length == 0 || o.Number.ToString() == wanted).ToList();
+            var trades = market.Trades(r.Session.UserId);
+            var rows = new List<Tuple<DateTime, string[]>>();
+            foreach (var o in orders)
+            {
+                Func<DateTime, string, long, decimal, Tuple<DateTime, string[]>> row = (time, activity, quantity, price) => Tuple.Create(time, new[] {
+                    o.Number.ToString(), time.ToString("HH:mm:ss"), activity, ExchangeName(o.Exchange), o.Symbol, o.Token, o.Buy ? General.BUY : General.SELL, quantity.ToString(), Money(price) });
+                rows.Add(row(o.Time, "ENTRY", o.Quantity, o.Price));
+                rows.AddRange(trades.Where(t => t.OrderNumber == o.Number).Select(t => row(t.Time, "TRADE", t.Quantity, t.Price)));
+                if (o.Status == Market.Cancelled) rows.Add(row(rows.Max(x => x.Item1), "CANCELLED", o.Pending, o.Price));
+            }
+            return List(new[] { "ORDER NO", "TIME", "ACTIVITY", "EXCH", "SYMBOL", "TOKEN", "BUY/SELL", "QTY", "PRICE" }, "NSSSSSSNN",
+                rows.OrderBy(x => x.Item1).Select(x => x.Item2));
         }
     }
 }

@@ -1,4 +1,3 @@
-Imports System.Net
 Imports System.Reflection
 Imports System.Windows.Forms
 Imports Xunit
@@ -55,18 +54,16 @@ Public Class specialTests
     End Function
 
     ''' <summary>
-    ''' Posts a request to the stand-in server in the logged-in user's session, as another
-    ''' terminal of the user would (the orders a summary then lists).
+    ''' Sends a request to the server in the logged-in user's session through the program's own
+    ''' request routine (whose last two slots carry the session's key), as the user's other screens do.
     ''' </summary>
     Private Shared Function Post(ByVal pstrServlet As String, ByVal ParamArray pstrFields() As String) As String
-        Using lobjClient As New WebClient()
-            Dim lobjForm As New Specialized.NameValueCollection()
-            For lintIndex As Integer = 0 To pstrFields.Length - 1 Step 2
-                lobjForm.Add(pstrFields(lintIndex), pstrFields(lintIndex + 1))
-            Next
-            lobjForm.Add("key", 큕.Globals.gobjLoginDetails.LoginKeyValue)
-            Return Text.Encoding.UTF8.GetString(lobjClient.UploadValues("http://" & HTTPRequestHelper.HTTPHelper.ServerCurrent & pstrServlet, lobjForm))
-        End Using
+        Dim lstrNames As New List(Of String), lstrValues As New List(Of String)
+        For lintIndex As Integer = 0 To pstrFields.Length - 1 Step 2
+            lstrNames.Add(pstrFields(lintIndex))
+            lstrValues.Add(pstrFields(lintIndex + 1))
+        Next
+        Return GetDataFromServer(pstrServlet, lstrNames.Concat({"", ""}).ToArray(), lstrValues.Concat({"", ""}).ToArray())
     End Function
 
     ' Bulk upload: two orders typed into the sheet are sent in one upload; the server places both
@@ -136,6 +133,32 @@ Public Class specialTests
                 AllOpen(Sub(b) lblnOpen = b, GetType(frmELRANIXStocks), GetType(frmSLBMarketData))))
         End Using
         Assert.True(lblnOpen)
+    End Sub
+
+    ' The activity log (and the message log, which opens it) lists what happened to the user's
+    ' orders as the server tells it: the entry of a buy and of a crossing sell, then their trade.
+    <Fact>
+    Public Sub TheActivityLogListsTheEntriesAndTradesOfTheOrders()
+        Dim lobjRows As New List(Of String)
+        Using New ProgramRun.StandInSetup()
+            ProgramRun.LogIn("DEMO", "demo123", False, Steps(
+                Function(main)
+                    Post(Constants.OrderConstants.URL_UPLOAD_BULK_ORDERS, Constants.OrderConstants.PARAMBULKORDERMODE, Constants.OrderConstants.PARAMBULKORDERMODEUPLOAD,
+                         Constants.OrderConstants.PARAMBULKORDERFILEDATA, "NSE,1,22,ACC,BUY,10,100" & vbLf & "NSE,1,22,ACC,SELL,4,99")
+                    Return True
+                End Function,
+                Menu("mntMessageLog_click"),
+                Function(main)
+                    Dim lobjLog As frmListActivityLog = Open(Of frmListActivityLog)()
+                    If lobjLog Is Nothing OrElse lobjLog.ctlList.Items.Count = 0 Then Return False
+                    For Each lobjItem As ListViewItem In lobjLog.ctlList.Items
+                        lobjRows.Add(String.Join("|", lobjItem.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(s) s.Text)))
+                    Next
+                    Return True
+                End Function))
+        End Using
+        Assert.Equal({"1001|ENTRY|BUY|10|100.00", "1001|TRADE|BUY|4|100.00", "1002|ENTRY|SELL|4|99.00", "1002|TRADE|SELL|4|100.00"},
+                     lobjRows.Select(Function(r) String.Join("|", r.Split("|"c).Where(Function(f, i) i = 0 OrElse i = 2 OrElse i >= 6))).OrderBy(Function(r) r))
     End Sub
 
 End Class

@@ -19,10 +19,12 @@ Public Class ServerListForm
         Controls.Add(ctlList)
     End Sub
 
-    ''' <summary>Asks for the list again, with the names and values of the filter given.</summary>
+    ''' <summary>
+    ''' Asks for the list again, with the names and values of the filter given and the two last
+    ''' slots that the request routine fills with the session's key.
+    ''' </summary>
     Public Overridable Sub OpenReport(Optional ByVal pstrNames As String() = Nothing, Optional ByVal pstrValues As String() = Nothing)
         Try
-            ' Two more slots, which the request fills with the session key and the thick-client pair.
             Dim lstrReply As String = GetDataFromServer(mstrServlet, If(pstrNames, New String() {}).Concat({"", ""}).ToArray(), If(pstrValues, New String() {}).Concat({"", ""}).ToArray())
             ctlList.Items.Clear()
             ctlList.SetMessage(lstrReply)

@@ -21,7 +21,7 @@ namespace TradingServer
         }
 
         // The status names by the value the window sends for each; the first name of a value stands for it.
-        static readonly string[][] StatusNames =
+        static readonly string[][] MarketStatusNames =
         {
             new[] { General.STATUS_PREOPEN_VALUE, General.STATUS_PREOPEN }, new[] { General.STATUS_OPEN_VALUE, General.STATUS_OPEN },
             new[] { General.STATUS_OPENING_VALUE, General.STATUS_OPENING }, new[] { General.STATUS_POSTCLOSE_VALUE, General.STATUS_POSTCLOSE },
@@ -42,7 +42,7 @@ namespace TradingServer
         {
             if (r.Session == null) return Failed + "|Not logged in";
             string key = ExchangeId(r.Named(StatusBean.f_ExId).Trim()) + "|" + r.Named(StatusBean.f_ExSegmentId).Trim();
-            string name = StatusNames.Where(s => s[0] == r.Named(StatusBean.f_Status).Trim()).Select(s => s[1]).FirstOrDefault();
+            string name = MarketStatusNames.Where(s => s[0] == r.Named(StatusBean.f_Status).Trim()).Select(s => s[1]).FirstOrDefault();
             if (name == null) return Failed + "|Unknown status " + r.Named(StatusBean.f_Status);
             lock (statuses)
             {

@@ -231,4 +231,23 @@ Public Class adminTests
         Assert.Equal({"Dealers"}, lobjFound)
     End Sub
 
+    ' The rights limits list is made (its back-office switch read from the program's setting) and
+    ' asks the server for the limits, with no message of a failure.
+    <Fact>
+    Public Sub TheRightsLimitsListOpensAndAsksTheServer()
+        Dim lblnOpen As Boolean
+        Using New ProgramRun.StandInSetup()
+            Dim lobjPlayer As New Player(
+                Menu("mntRightsLimits_Click"),
+                Function(m)
+                    lblnOpen = Open(Of frmListRightLimits)() IsNot Nothing
+                    Return True
+                End Function)
+            ProgramRun.LogIn("DEMO", "demo123", False, AddressOf lobjPlayer.Tick)
+            If lobjPlayer.Failure IsNot Nothing Then Throw lobjPlayer.Failure
+            Assert.Empty(lobjPlayer.Messages)
+        End Using
+        Assert.True(lblnOpen)
+    End Sub
+
 End Class

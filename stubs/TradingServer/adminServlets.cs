@@ -25,6 +25,8 @@ namespace TradingServer
         /// <summary>The depositories and banks (id, name) the server knows.</summary>
         static readonly string[][] Depositories = { new[] { "1", "NSDL" }, new[] { "2", "CDSL" } };
         static readonly string[][] Banks = { new[] { "1", "First Bank" }, new[] { "2", "Second Bank" } };
+        /// <summary>The user groups (id, name) the server knows.</summary>
+        static readonly string[][] Groups = { new[] { "1", "Dealers" }, new[] { "2", "Branch Dealers" }, new[] { "3", "Clients" } };
         /// <summary>The actions (id, name) a role can allow or refuse.</summary>
         static readonly string[][] Actions = { new[] { "1", "Place orders" }, new[] { "2", "Modify orders" }, new[] { "3", "Cancel orders" }, new[] { "4", "View reports" } };
         /// <summary>A role: id, name, creator, and its actions (role-action id, action id, grant: 0 allowed, 1 refused).</summary>
@@ -46,6 +48,11 @@ namespace TradingServer
             servlets[ActionBean.SERVLET_GET_ACTIONS] = r => r.Session == null ? Failed + "|Not logged in"
                 : Ok + "|~" + string.Join("|", Actions.Select(a => a[0])) + "~" + string.Join("|", Actions.Select(a => a[1]));
             servlets[RoleBean.SERVLET_LIST_ROLES] = ListRoles;
+            // The groups whose name holds the text sent (the group search's only field): three
+            // records before the rows, each row id | name.
+            servlets["AGGROUPS"] = r => r.Session == null ? Failed + "|Not logged in"
+                : string.Join("~", new[] { Ok + "|", "", "" }.Concat(Groups.Where(g => g[1].IndexOf(r.Fields.Where(f => f.Key.Length > 0).Select(f => f.Value).FirstOrDefault() ?? "", StringComparison.OrdinalIgnoreCase) >= 0)
+                    .Select(g => string.Join("|", g))));
             servlets[RoleActionBean.SERVLET_GET_ROLE_DETAILS] = RoleDetails;
             servlets[RoleActionBean.SERVLET_ADD_ROLE] = servlets[RoleActionBean.SERVLET_EDIT_ROLE] = SaveRole;
             servlets[RoleActionBean.SERVLET_DELETE_ROLE] = r =>

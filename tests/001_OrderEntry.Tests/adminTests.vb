@@ -250,4 +250,25 @@ Public Class adminTests
         Assert.True(lblnOpen)
     End Sub
 
+    ' The group search lists the server's groups whose name holds the text typed.
+    <Fact>
+    Public Sub TheGroupSearchListsTheGroupsThatMatch()
+        Dim lobjFound As List(Of String) = Nothing
+        Using New ProgramRun.StandInSetup()
+            Dim lobjPlayer As New Player(
+                Menu("mntUserGroupLevel_Click"),
+                Function(m)
+                    Dim lfrmGroups As frmSearchGroups = Open(Of frmSearchGroups)()
+                    If lfrmGroups Is Nothing Then Return False
+                    Field(Of TextBox)(lfrmGroups, "txtGroup").Text = "deal"
+                    Field(Of Button)(lfrmGroups, "btnSearch").PerformClick()
+                    lobjFound = Field(Of ListBox)(lfrmGroups, "lstGroups").Items.Cast(Of Groups)().Select(Function(g) g.Text).ToList()
+                    Return True
+                End Function)
+            ProgramRun.LogIn("DEMO", "demo123", False, AddressOf lobjPlayer.Tick)
+            If lobjPlayer.Failure IsNot Nothing Then Throw lobjPlayer.Failure
+        End Using
+        Assert.Equal({"Dealers", "Branch Dealers"}, lobjFound)
+    End Sub
+
 End Class

@@ -231,4 +231,44 @@ Public Class adminTests
         Assert.Equal({"Dealers"}, lobjFound)
     End Sub
 
+    ' The rights limits list is made (its back-office switch read from the program's setting) and
+    ' asks the server for the limits, with no message of a failure.
+    <Fact>
+    Public Sub TheRightsLimitsListOpensAndAsksTheServer()
+        Dim lblnOpen As Boolean
+        Using New ProgramRun.StandInSetup()
+            Dim lobjPlayer As New Player(
+                Menu("mntRightsLimits_Click"),
+                Function(m)
+                    lblnOpen = Open(Of frmListRightLimits)() IsNot Nothing
+                    Return True
+                End Function)
+            ProgramRun.LogIn("DEMO", "demo123", False, AddressOf lobjPlayer.Tick)
+            If lobjPlayer.Failure IsNot Nothing Then Throw lobjPlayer.Failure
+            Assert.Empty(lobjPlayer.Messages)
+        End Using
+        Assert.True(lblnOpen)
+    End Sub
+
+    ' The group search lists the server's groups whose name holds the text typed.
+    <Fact>
+    Public Sub TheGroupSearchListsTheGroupsThatMatch()
+        Dim lobjFound As List(Of String) = Nothing
+        Using New ProgramRun.StandInSetup()
+            Dim lobjPlayer As New Player(
+                Menu("mntUserGroupLevel_Click"),
+                Function(m)
+                    Dim lfrmGroups As frmSearchGroups = Open(Of frmSearchGroups)()
+                    If lfrmGroups Is Nothing Then Return False
+                    Field(Of TextBox)(lfrmGroups, "txtGroup").Text = "deal"
+                    Field(Of Button)(lfrmGroups, "btnSearch").PerformClick()
+                    lobjFound = Field(Of ListBox)(lfrmGroups, "lstGroups").Items.Cast(Of Groups)().Select(Function(g) g.Text).ToList()
+                    Return True
+                End Function)
+            ProgramRun.LogIn("DEMO", "demo123", False, AddressOf lobjPlayer.Tick)
+            If lobjPlayer.Failure IsNot Nothing Then Throw lobjPlayer.Failure
+        End Using
+        Assert.Equal({"Dealers", "Branch Dealers"}, lobjFound)
+    End Sub
+
 End Class

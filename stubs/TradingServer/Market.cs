@@ -125,6 +125,9 @@ namespace TradingServer
 
         public List<Trade> Trades(long userId) { lock (Gate) return trades.Where(t => t.UserId == userId).ToList(); }
 
+        /// <summary>Every user's trades (each match is a buy and a sell).</summary>
+        public List<Trade> Trades() { lock (Gate) return trades.ToList(); }
+
         /// <summary>The mean last price of the exchange's traded scrips, 0 before its first trade.</summary>
         public decimal MeanLast(string exchange)
         {

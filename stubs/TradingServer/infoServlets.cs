@@ -12,6 +12,38 @@ namespace TradingServer
     {
         partial void AddMarketInfoServlets()
         {
+            servlets[TopGainerBean.SERVLET_NAME_LIST_TOP_GAINERS] = r => Scanner(r, q => q.Change > 0, q => -q.Change);
+            servlets[TopLoserBean.SERVLET_NAME_LIST_TOP_LOSERS] = r => Scanner(r, q => q.Change < 0, q => q.Change);
+            servlets[MarketConstants.URL_LIST_MOST_ACTIVE_BY_VOLUME] = r => Scanner(r, q => q.Quote.Volume > 0, q => -q.Quote.Volume);
+            servlets[MarketConstants.URL_LIST_MOST_ACTIVE_BY_VALUE] = r => Scanner(r, q => q.Value > 0, q => -q.Value);
+        }
+
+        class Mover
+        {
+            public Quote Quote;
+            public string Symbol;
+            public decimal Change => Quote.Open == 0 ? 0 : Math.Round((Quote.Last - Quote.Open) * 100 / Quote.Open, 2);
+            public decimal Value => Quote.Volume * Quote.Average;
+        }
+
+        // The scanners (top gainers and losers, most active by volume and value) send, in order:
+        // exchange id, segment, market, group, how many (top), and the highest and lowest last price
+        // wanted. The traded scrips of the exchange and market that pass the scanner's test are
+        // listed in its order, with their change from the day's first trade.
+        string Scanner(Request r, Func<Mover, bool> test, Func<Mover, decimal> order)
+        {
+            if (r.Session == null) return Failed + "|Not logged in";
+            string exchange = r.At(0), marketId = r.At(2);
+            decimal high, low;
+            bool hasHigh = decimal.TryParse(r.At(5), System.Globalization.NumberStyles.Number, System.Globalization.CultureInfo.InvariantCulture, out high) && high > 0;
+            bool hasLow = decimal.TryParse(r.At(6), System.Globalization.NumberStyles.Number, System.Globalization.CultureInfo.InvariantCulture, out low) && low > 0;
+            int top = int.TryParse(r.At(4), out int n) && n > 0 ? n : int.MaxValue;
+            var movers = market.Trades().Where(t => (exchange.Length == 0 || t.Exchange == exchange) && (marketId.Length == 0 || t.Market == marketId))
+                .GroupBy(t => t.Exchange + "|" + t.Token).Select(g => new Mover { Quote = market.Quote(g.First().Exchange, g.First().Token), Symbol = g.First().Symbol ?? "" })
+                .Where(m => (!hasHigh || m.Quote.Last <= high) && (!hasLow || m.Quote.Last >= low)).Where(test).OrderBy(order).Take(top);
+            return List(new[] { "SYMBOL", "EXCH", "TOKEN", "LTP", "OPEN", "HIGH", "LOW", "CHANGE", "% CHANGE", "VOLUME", "VALUE" }, "SSSNNNNNNNN",
+                movers.Select(m => new[] { m.Symbol, ExchangeName(m.Quote.Exchange), m.Quote.Token, Money(m.Quote.Last), Money(m.Quote.Open), Money(m.Quote.High), Money(m.Quote.Low),
+                    Money(m.Quote.Last - m.Quote.Open), Money(m.Change), m.Quote.Volume.ToString(), Money(m.Value) }));
         }
 
         // A market picture subscription names its scrip "token^exchange^market" (the client's

@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Net
 Imports System.Windows.Forms
 Imports Xunit
 
@@ -13,8 +14,61 @@ Public Class infoTests
         GetType(frmMDI).GetMethod(pstrHandler, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public, Nothing, Type.EmptyTypes, Nothing).Invoke(pobjMain, Nothing)
     End Sub
 
+    ''' <summary>
+    ''' Another session of the stand-in sells and buys the quantity of NSE equity token at each
+    ''' price in turn, so that the scrip trades there.
+    ''' </summary>
+    Private Shared Sub Trade(ByVal pintPort As Integer, ByVal pstrToken As String, ParamArray ByVal parrPrices() As String)
+        Using lobjClient As New WebClient()
+            Dim Post As Func(Of String, String, String) = Function(pstrServlet, pstrFields)
+                                                             lobjClient.Headers(HttpRequestHeader.ContentType) = "application/x-www-form-urlencoded"
+                                                             Return lobjClient.UploadString("http://127.0.0.1:" & pintPort & "/" & pstrServlet, pstrFields)
+                                                         End Function
+            Dim lstrKey As String = Post("UrlLogin", "a=&b=DEMO&c=demo123&d=tx123").Split("~"c)(1).Split("|"c)(1)
+            For Each lstrPrice As String In parrPrices
+                For Each lstrSide As String In {Constants.General.SELL, Constants.General.BUY}
+                    Post(Constants.OrderConstants.URL_ADD_ORDER, String.Join("&", Constants.OrderBean.f_BuySellIndicator & "=" & lstrSide, Constants.OrderBean.f_Volume & "=10",
+                         Constants.OrderBean.f_Price & "=" & lstrPrice, Constants.OrderBean.f_Token & "=" & pstrToken, Constants.OrderBean.f_Exchange & "=" & Constants.General.EX_NSE,
+                         Constants.OrderBean.f_Market & "=" & Constants.General.MKT_EQUITY_VALUE, "key=" & lstrKey))
+                Next
+            Next
+        End Using
+    End Sub
+
+    ' Three scrips trade up 10 %, up 3 % and down 5 % from their first trade; the top gainers of
+    ' the menu list the two that rose, the most risen first.
+    <Fact>
+    Public Sub TheTopGainersListTheScripsThatRoseMostFirst()
+        Using lobjSetup As New ProgramRun.StandInSetup()
+            Trade(lobjSetup.Port, "500", "100", "110")
+            Trade(lobjSetup.Port, "501", "100", "95")
+            Trade(lobjSetup.Port, "502", "100", "103")
+            Dim lobjRows As New List(Of String)
+            Dim lintTicks As Integer
+            ProgramRun.LogIn("DEMO", "demo123", False,
+                Function(pobjMain, pobjTexts)
+                    lintTicks += 1
+                    If lintTicks = 1 Then Menu(pobjMain, "mnuTopGainers_Click")
+                    Dim lobjForm As frmListTopGainers = Application.OpenForms.OfType(Of frmListTopGainers)().FirstOrDefault()
+                    If lintTicks = 2 Then
+                        lobjForm.cboExchange.SelectedIndex = lobjForm.cboExchange.FindStringExact(Constants.General.EX_NSE)
+                        lobjForm.cboMarket.SelectedIndex = lobjForm.cboMarket.FindStringExact(Constants.General.MKT_EQUITY)
+                        lobjForm.btnFind.PerformClick()
+                    End If
+                    If lobjForm Is Nothing OrElse (lobjForm.ctlInheritedList.GetItemCountNew() = 0 AndAlso lintTicks < 50) Then Return False
+                    Dim lintToken As Integer = lobjForm.ctlInheritedList.GetColumnIndex("TOKEN"), lintChange As Integer = lobjForm.ctlInheritedList.GetColumnIndex("% CHANGE")
+                    For lintRow As Integer = 0 To lobjForm.ctlInheritedList.GetItemCountNew() - 1
+                        lobjRows.Add(lobjForm.ctlInheritedList.GetItemAtNew(lintRow, lintToken) & " " & lobjForm.ctlInheritedList.GetItemAtNew(lintRow, lintChange))
+                    Next
+                    Return True
+                End Function)
+            Assert.Equal({"500 10.00", "502 3.00"}, lobjRows)
+        End Using
+    End Sub
+
     ' The user's alert (the last price of NSE equity token 500 at or above 101) stands in the
-    ' user's alerts database that the login opens; the alert details of the menu list it.
+    ' user's alerts database that the login opens; the alert details of the menu list it, and it
+    ' leaves the list when deleted.
     <Fact>
     Public Sub TheAlertDetailsListTheUsersAlerts()
         Using lobjSetup As New ProgramRun.StandInSetup()
@@ -29,6 +83,7 @@ Public Class infoTests
                 lobjCommand.ExecuteNonQuery()
             End Using
             Dim lobjRows As New List(Of String)
+            Dim lintLeft As Integer = -1
             ProgramRun.LogIn("DEMO", "demo123", False,
                 Function(pobjMain, pobjTexts)
                     Menu(pobjMain, "mntUserAlertDetails_Click")
@@ -36,12 +91,16 @@ Public Class infoTests
                     For Each lobjItem As ListViewItem In lobjList.lvwAlerts.Items
                         lobjRows.Add(String.Join("|", lobjItem.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(s) s.Text)))
                     Next
+                    ' The alert window's delete takes it out of the database and the list.
+                    frmListUserAlerts.DeleteAlert("7")
+                    lintLeft = lobjList.lvwAlerts.Items.Count
                     lobjList.cmdClose.PerformClick()
                     Return True
                 End Function)
             Assert.Equal(1, lobjRows.Count)
             Assert.StartsWith("7|", lobjRows(0))
             Assert.Contains("|500|ACME|", lobjRows(0))
+            Assert.Equal(0, lintLeft)
         End Using
     End Sub
 

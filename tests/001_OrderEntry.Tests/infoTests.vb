@@ -18,7 +18,7 @@ Public Class infoTests
     ''' Another session of the stand-in sells and buys the quantity of NSE equity token at each
     ''' price in turn, so that the scrip trades there.
     ''' </summary>
-    Private Shared Sub Trade(ByVal pintPort As Integer, ByVal pstrToken As String, ParamArray ByVal parrPrices() As String)
+    Private Shared Sub Trade(ByVal pintPort As Integer, ByVal pstrToken As String, ByVal pintQuantity As Integer, ParamArray ByVal parrPrices() As String)
         Using lobjClient As New WebClient()
             Dim Post As Func(Of String, String, String) = Function(pstrServlet, pstrFields)
                                                              lobjClient.Headers(HttpRequestHeader.ContentType) = "application/x-www-form-urlencoded"
@@ -27,7 +27,7 @@ Public Class infoTests
             Dim lstrKey As String = Post("UrlLogin", "a=&b=DEMO&c=demo123&d=tx123").Split("~"c)(1).Split("|"c)(1)
             For Each lstrPrice As String In parrPrices
                 For Each lstrSide As String In {Constants.General.SELL, Constants.General.BUY}
-                    Post(Constants.OrderConstants.URL_ADD_ORDER, String.Join("&", Constants.OrderBean.f_BuySellIndicator & "=" & lstrSide, Constants.OrderBean.f_Volume & "=10",
+                    Post(Constants.OrderConstants.URL_ADD_ORDER, String.Join("&", Constants.OrderBean.f_BuySellIndicator & "=" & lstrSide, Constants.OrderBean.f_Volume & "=" & pintQuantity,
                          Constants.OrderBean.f_Price & "=" & lstrPrice, Constants.OrderBean.f_Token & "=" & pstrToken, Constants.OrderBean.f_Exchange & "=" & Constants.General.EX_NSE,
                          Constants.OrderBean.f_Market & "=" & Constants.General.MKT_EQUITY_VALUE, "key=" & lstrKey))
                 Next
@@ -35,34 +35,49 @@ Public Class infoTests
         End Using
     End Sub
 
-    ' Three scrips trade up 10 %, up 3 % and down 5 % from their first trade; the top gainers of
-    ' the menu list the two that rose, the most risen first.
-    <Fact>
-    Public Sub TheTopGainersListTheScripsThatRoseMostFirst()
+    ''' <summary>A control of the window by its name.</summary>
+    Private Shared Function Control(Of T)(ByVal pobjForm As Form, ByVal pstrName As String) As T
+        Return CType(pobjForm.GetType().GetProperty(pstrName, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).GetValue(pobjForm), T)
+    End Function
+
+    ' Three scrips trade up 10 % (20 shares), down 5 % (60) and up 3 % (40) from their first trade.
+    ' Each scanner of the menu, asked for NSE equity (Find), lists the scrips it finds in its order:
+    ' the top gainers those that rose, the top losers those that fell, the most active by volume
+    ' and by value all of them.
+    <Theory>
+    <InlineData("mnuTopGainers_Click", GetType(frmListTopGainers), "% CHANGE", "500 10.00|502 3.00")>
+    <InlineData("TopLosersToolStripMenuItemClick", GetType(frmListTopLosers), "% CHANGE", "501 -5.00")>
+    <InlineData("mostActiveByVolumeToolStripMenuItem_Click", GetType(frmListMostActiveByVolume), "VOLUME", "501 60|502 40|500 20")>
+    <InlineData("mnuMostActiveByValue_Click", GetType(frmListMostActiveByValue), "VALUE", "501 5850.00|502 4060.00|500 2100.00")>
+    Public Sub AScannerListsTheScripsItFindsInItsOrder(ByVal pstrHandler As String, ByVal pobjWindow As Type, ByVal pstrColumn As String, ByVal pstrExpected As String)
         Using lobjSetup As New ProgramRun.StandInSetup()
-            Trade(lobjSetup.Port, "500", "100", "110")
-            Trade(lobjSetup.Port, "501", "100", "95")
-            Trade(lobjSetup.Port, "502", "100", "103")
+            Trade(lobjSetup.Port, "500", 10, "100", "110")
+            Trade(lobjSetup.Port, "501", 30, "100", "95")
+            Trade(lobjSetup.Port, "502", 20, "100", "103")
             Dim lobjRows As New List(Of String)
             Dim lintTicks As Integer
             ProgramRun.LogIn("DEMO", "demo123", False,
                 Function(pobjMain, pobjTexts)
                     lintTicks += 1
-                    If lintTicks = 1 Then Menu(pobjMain, "mnuTopGainers_Click")
-                    Dim lobjForm As frmListTopGainers = Application.OpenForms.OfType(Of frmListTopGainers)().FirstOrDefault()
+                    If lintTicks = 1 Then Menu(pobjMain, pstrHandler)
+                    Dim lobjForm As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType() Is pobjWindow)
+                    If lobjForm Is Nothing Then Return lintTicks > 50
+                    Dim lobjList As InheritedList.InheritedVirtualListfast = Control(Of InheritedList.InheritedVirtualListfast)(lobjForm, "ctlInheritedList")
                     If lintTicks = 2 Then
-                        lobjForm.cboExchange.SelectedIndex = lobjForm.cboExchange.FindStringExact(Constants.General.EX_NSE)
-                        lobjForm.cboMarket.SelectedIndex = lobjForm.cboMarket.FindStringExact(Constants.General.MKT_EQUITY)
-                        lobjForm.btnFind.PerformClick()
+                        Dim lobjExchange As ComboBox = Control(Of ComboBox)(lobjForm, "cboExchange"), lobjMarket As ComboBox = Control(Of ComboBox)(lobjForm, "cboMarket")
+                        lobjExchange.SelectedIndex = lobjExchange.FindStringExact(Constants.General.EX_NSE)
+                        lobjMarket.SelectedIndex = lobjMarket.FindStringExact(Constants.General.MKT_EQUITY)
+                        Control(Of Button)(lobjForm, "btnFind").PerformClick()
+                        Return False
                     End If
-                    If lobjForm Is Nothing OrElse (lobjForm.ctlInheritedList.GetItemCountNew() = 0 AndAlso lintTicks < 50) Then Return False
-                    Dim lintToken As Integer = lobjForm.ctlInheritedList.GetColumnIndex("TOKEN"), lintChange As Integer = lobjForm.ctlInheritedList.GetColumnIndex("% CHANGE")
-                    For lintRow As Integer = 0 To lobjForm.ctlInheritedList.GetItemCountNew() - 1
-                        lobjRows.Add(lobjForm.ctlInheritedList.GetItemAtNew(lintRow, lintToken) & " " & lobjForm.ctlInheritedList.GetItemAtNew(lintRow, lintChange))
+                    If lobjList.GetItemCountNew() = 0 AndAlso lintTicks < 50 Then Return False
+                    Dim lintToken As Integer = lobjList.GetColumnIndex("TOKEN"), lintValue As Integer = lobjList.GetColumnIndex(pstrColumn)
+                    For lintRow As Integer = 0 To lobjList.GetItemCountNew() - 1
+                        lobjRows.Add(lobjList.GetItemAtNew(lintRow, lintToken) & " " & lobjList.GetItemAtNew(lintRow, lintValue))
                     Next
                     Return True
                 End Function)
-            Assert.Equal({"500 10.00", "502 3.00"}, lobjRows)
+            Assert.Equal(pstrExpected, String.Join("|", lobjRows))
         End Using
     End Sub
 

@@ -99,6 +99,10 @@ Public Class infoTests
             End Using
             Dim lobjRows As New List(Of String)
             Dim lintLeft As Integer = -1
+            ' The run starts as the program's process does: without the alerts controller and
+            ' database an earlier run's login opened.
+            If gobjUserAlertController IsNot Nothing Then gobjUserAlertController.StopBroadcastPump = True
+            gobjUserAlertController = Nothing : gobjUserAlertConnection = Nothing
             ProgramRun.LogIn("DEMO", "demo123", False,
                 Function(pobjMain, pobjTexts)
                     Menu(pobjMain, "mntUserAlertDetails_Click")

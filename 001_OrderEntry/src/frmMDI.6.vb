@@ -532,6 +532,8 @@ Partial Public Class frmMDI
             If Not Globals.IsLoginCancelled Then
                 Globals.MisReport.ConnectionParameters = Globals.UtilityConnectionParameters
                 Me.tickerController = New TradeTickerController(Me.stsMain)
+                ' The chart program reads the session's masters and login from the file this writes.
+                SerializeBO()
 
 
                 ' Created only when absent, so repeated runs reuse the existing windows. As owned

@@ -81,6 +81,26 @@ Public Class infoTests
         End Using
     End Sub
 
+    ' The login writes the session (its login and masters) beside the program for the chart
+    ' program, which reads it back.
+    <Fact>
+    Public Sub TheLoginWritesTheSessionForTheChartProgram()
+        Dim lstrFile As String = Application.StartupPath & CHART_EXE_BO_FILE_NAME
+        Using lobjSetup As New ProgramRun.StandInSetup()
+            Try
+                File.Delete(lstrFile)
+                ProgramRun.LogIn("DEMO", "demo123", False)
+                Using lobjStream As New FileStream(lstrFile, FileMode.Open)
+                    Dim lobjSession As Utilities.BusinessLogic = CType(New Runtime.Serialization.Formatters.Binary.BinaryFormatter().Deserialize(lobjStream), Utilities.BusinessLogic)
+                    Assert.Equal(1001L, CLng(lobjSession.LoginDetails.UserId))
+                    Assert.Equal("DEMO", lobjSession.LoginDetails.UserLoginId)
+                End Using
+            Finally
+                File.Delete(lstrFile)
+            End Try
+        End Using
+    End Sub
+
     ' The user's alert (the last price of NSE equity token 500 at or above 101) stands in the
     ' user's alerts database that the login opens; the alert details of the menu list it, and it
     ' leaves the list when deleted.

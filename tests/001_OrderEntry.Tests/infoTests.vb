@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Net
 Imports System.Windows.Forms
 Imports Xunit
 
@@ -13,8 +14,96 @@ Public Class infoTests
         GetType(frmMDI).GetMethod(pstrHandler, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public, Nothing, Type.EmptyTypes, Nothing).Invoke(pobjMain, Nothing)
     End Sub
 
+    ''' <summary>
+    ''' Another session of the stand-in sells and buys the quantity of NSE equity token at each
+    ''' price in turn, so that the scrip trades there.
+    ''' </summary>
+    Private Shared Sub Trade(ByVal pintPort As Integer, ByVal pstrToken As String, ByVal pintQuantity As Integer, ParamArray ByVal parrPrices() As String)
+        Using lobjClient As New WebClient()
+            Dim Post As Func(Of String, String, String) = Function(pstrServlet, pstrFields)
+                                                             lobjClient.Headers(HttpRequestHeader.ContentType) = "application/x-www-form-urlencoded"
+                                                             Return lobjClient.UploadString("http://127.0.0.1:" & pintPort & "/" & pstrServlet, pstrFields)
+                                                         End Function
+            Dim lstrKey As String = Post("UrlLogin", "a=&b=DEMO&c=demo123&d=tx123").Split("~"c)(1).Split("|"c)(1)
+            For Each lstrPrice As String In parrPrices
+                For Each lstrSide As String In {Constants.General.SELL, Constants.General.BUY}
+                    Post(Constants.OrderConstants.URL_ADD_ORDER, String.Join("&", Constants.OrderBean.f_BuySellIndicator & "=" & lstrSide, Constants.OrderBean.f_Volume & "=" & pintQuantity,
+                         Constants.OrderBean.f_Price & "=" & lstrPrice, Constants.OrderBean.f_Token & "=" & pstrToken, Constants.OrderBean.f_Exchange & "=" & Constants.General.EX_NSE,
+                         Constants.OrderBean.f_Market & "=" & Constants.General.MKT_EQUITY_VALUE, "key=" & lstrKey))
+                Next
+            Next
+        End Using
+    End Sub
+
+    ''' <summary>A control of the window by its name.</summary>
+    Private Shared Function Control(Of T)(ByVal pobjForm As Form, ByVal pstrName As String) As T
+        Return CType(pobjForm.GetType().GetProperty(pstrName, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).GetValue(pobjForm), T)
+    End Function
+
+    ' Three scrips trade up 10 % (20 shares), down 5 % (60) and up 3 % (40) from their first trade.
+    ' Each scanner of the menu, asked for NSE equity (Find), lists the scrips it finds in its order:
+    ' the top gainers those that rose, the top losers those that fell, the most active by volume
+    ' and by value all of them.
+    <Theory>
+    <InlineData("mnuTopGainers_Click", GetType(frmListTopGainers), "% CHANGE", "500 10.00|502 3.00")>
+    <InlineData("TopLosersToolStripMenuItemClick", GetType(frmListTopLosers), "% CHANGE", "501 -5.00")>
+    <InlineData("mostActiveByVolumeToolStripMenuItem_Click", GetType(frmListMostActiveByVolume), "VOLUME", "501 60|502 40|500 20")>
+    <InlineData("mnuMostActiveByValue_Click", GetType(frmListMostActiveByValue), "VALUE", "501 5850.00|502 4060.00|500 2100.00")>
+    Public Sub AScannerListsTheScripsItFindsInItsOrder(ByVal pstrHandler As String, ByVal pobjWindow As Type, ByVal pstrColumn As String, ByVal pstrExpected As String)
+        Using lobjSetup As New ProgramRun.StandInSetup()
+            Trade(lobjSetup.Port, "500", 10, "100", "110")
+            Trade(lobjSetup.Port, "501", 30, "100", "95")
+            Trade(lobjSetup.Port, "502", 20, "100", "103")
+            Dim lobjRows As New List(Of String)
+            Dim lintTicks As Integer
+            ProgramRun.LogIn("DEMO", "demo123", False,
+                Function(pobjMain, pobjTexts)
+                    lintTicks += 1
+                    If lintTicks = 1 Then Menu(pobjMain, pstrHandler)
+                    Dim lobjForm As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType() Is pobjWindow)
+                    If lobjForm Is Nothing Then Return lintTicks > 50
+                    Dim lobjList As InheritedList.InheritedVirtualListfast = Control(Of InheritedList.InheritedVirtualListfast)(lobjForm, "ctlInheritedList")
+                    If lintTicks = 2 Then
+                        Dim lobjExchange As ComboBox = Control(Of ComboBox)(lobjForm, "cboExchange"), lobjMarket As ComboBox = Control(Of ComboBox)(lobjForm, "cboMarket")
+                        lobjExchange.SelectedIndex = lobjExchange.FindStringExact(Constants.General.EX_NSE)
+                        lobjMarket.SelectedIndex = lobjMarket.FindStringExact(Constants.General.MKT_EQUITY)
+                        Control(Of Button)(lobjForm, "btnFind").PerformClick()
+                        Return False
+                    End If
+                    If lobjList.GetItemCountNew() = 0 AndAlso lintTicks < 50 Then Return False
+                    Dim lintToken As Integer = lobjList.GetColumnIndex("TOKEN"), lintValue As Integer = lobjList.GetColumnIndex(pstrColumn)
+                    For lintRow As Integer = 0 To lobjList.GetItemCountNew() - 1
+                        lobjRows.Add(lobjList.GetItemAtNew(lintRow, lintToken) & " " & lobjList.GetItemAtNew(lintRow, lintValue))
+                    Next
+                    Return True
+                End Function)
+            Assert.Equal(pstrExpected, String.Join("|", lobjRows))
+        End Using
+    End Sub
+
+    ' The login writes the session (its login and masters) beside the program for the chart
+    ' program, which reads it back.
+    <Fact>
+    Public Sub TheLoginWritesTheSessionForTheChartProgram()
+        Dim lstrFile As String = Application.StartupPath & CHART_EXE_BO_FILE_NAME
+        Using lobjSetup As New ProgramRun.StandInSetup()
+            Try
+                File.Delete(lstrFile)
+                ProgramRun.LogIn("DEMO", "demo123", False)
+                Using lobjStream As New FileStream(lstrFile, FileMode.Open)
+                    Dim lobjSession As Utilities.BusinessLogic = CType(New Runtime.Serialization.Formatters.Binary.BinaryFormatter().Deserialize(lobjStream), Utilities.BusinessLogic)
+                    Assert.Equal(1001L, CLng(lobjSession.LoginDetails.UserId))
+                    Assert.Equal("DEMO", lobjSession.LoginDetails.UserLoginId)
+                End Using
+            Finally
+                File.Delete(lstrFile)
+            End Try
+        End Using
+    End Sub
+
     ' The user's alert (the last price of NSE equity token 500 at or above 101) stands in the
-    ' user's alerts database that the login opens; the alert details of the menu list it.
+    ' user's alerts database that the login opens; the alert details of the menu list it, and it
+    ' leaves the list when deleted.
     <Fact>
     Public Sub TheAlertDetailsListTheUsersAlerts()
         Using lobjSetup As New ProgramRun.StandInSetup()
@@ -29,6 +118,11 @@ Public Class infoTests
                 lobjCommand.ExecuteNonQuery()
             End Using
             Dim lobjRows As New List(Of String)
+            Dim lintLeft As Integer = -1
+            ' The run starts as the program's process does: without the alerts controller and
+            ' database an earlier run's login opened.
+            If gobjUserAlertController IsNot Nothing Then gobjUserAlertController.StopBroadcastPump = True
+            gobjUserAlertController = Nothing : gobjUserAlertConnection = Nothing
             ProgramRun.LogIn("DEMO", "demo123", False,
                 Function(pobjMain, pobjTexts)
                     Menu(pobjMain, "mntUserAlertDetails_Click")
@@ -36,12 +130,16 @@ Public Class infoTests
                     For Each lobjItem As ListViewItem In lobjList.lvwAlerts.Items
                         lobjRows.Add(String.Join("|", lobjItem.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(s) s.Text)))
                     Next
+                    ' The alert window's delete takes it out of the database and the list.
+                    frmListUserAlerts.DeleteAlert("7")
+                    lintLeft = lobjList.lvwAlerts.Items.Count
                     lobjList.cmdClose.PerformClick()
                     Return True
                 End Function)
             Assert.Equal(1, lobjRows.Count)
             Assert.StartsWith("7|", lobjRows(0))
             Assert.Contains("|500|ACME|", lobjRows(0))
+            Assert.Equal(0, lintLeft)
         End Using
     End Sub
 

@@ -163,4 +163,21 @@ Public Class sessionTests
         Assert.Contains(Constants.General.EX_NSE & " " & Constants.General.MKT_DERIVATIVE & " " & Constants.General.STATUS_OPEN, lobjRows)
     End Sub
 
+    ' Feedback from the menu: an empty message is caught by the window; a typed one is sent, and
+    ' the window closes when the server has taken it.
+    <Fact>
+    Public Sub FeedbackIsSentOnlyWithAMessage()
+        Dim lobjUser As New User()
+        Dim lobjSend = Function(pstrText As String) InWindow(Of frmFeedBack)(
+            Sub(f)
+                f.txtDetails.Text = pstrText
+                f.btnSendFeedBack.PerformClick()
+            End Sub)
+        lobjUser.Steps.AddRange({Menu("mntFeedback_Click"), lobjSend("  "), Shown(lobjUser, 1), lobjSend("The order book is quick."), Closed(Of frmFeedBack)()})
+        lobjUser.Run()
+        Assert.True(lobjUser.Finished)
+        Assert.Single(lobjUser.Messages)
+        Assert.Contains("Please Type Message", lobjUser.Messages(0))
+    End Sub
+
 End Class

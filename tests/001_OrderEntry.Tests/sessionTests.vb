@@ -180,4 +180,18 @@ Public Class sessionTests
         Assert.Contains("Please Type Message", lobjUser.Messages(0))
     End Sub
 
+    ' The list of short cut keys from the menu shows the user's keys with their actions.
+    <Fact>
+    Public Sub TheShortCutKeysListTheUsersKeys()
+        Dim lobjUser As New User()
+        Dim lobjRows As New List(Of String)
+        lobjUser.Steps.AddRange({Menu("OpenKeyMap_Click"),
+            InWindow(Of KeyMaps.frmListShortCutKeys)(Sub(f) lobjRows.AddRange(CType(f.Controls.Find("ctlInheritedList", True)(0), ListView).Items.Cast(Of ListViewItem)().Select(Function(i) String.Join(" ", i.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(c) c.Text))))),
+            Function(m) True})
+        lobjUser.Run()
+        Assert.True(lobjUser.Finished)
+        Assert.Empty(lobjUser.Messages)
+        Assert.Contains("frmMDI Net Position F9", lobjRows)
+    End Sub
+
 End Class

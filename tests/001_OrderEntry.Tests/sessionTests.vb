@@ -163,4 +163,35 @@ Public Class sessionTests
         Assert.Contains(Constants.General.EX_NSE & " " & Constants.General.MKT_DERIVATIVE & " " & Constants.General.STATUS_OPEN, lobjRows)
     End Sub
 
+    ' Feedback from the menu: an empty message is caught by the window; a typed one is sent, and
+    ' the window closes when the server has taken it.
+    <Fact>
+    Public Sub FeedbackIsSentOnlyWithAMessage()
+        Dim lobjUser As New User()
+        Dim lobjSend = Function(pstrText As String) InWindow(Of frmFeedBack)(
+            Sub(f)
+                f.txtDetails.Text = pstrText
+                f.btnSendFeedBack.PerformClick()
+            End Sub)
+        lobjUser.Steps.AddRange({Menu("mntFeedback_Click"), lobjSend("  "), Shown(lobjUser, 1), lobjSend("The order book is quick."), Closed(Of frmFeedBack)()})
+        lobjUser.Run()
+        Assert.True(lobjUser.Finished)
+        Assert.Single(lobjUser.Messages)
+        Assert.Contains("Please Type Message", lobjUser.Messages(0))
+    End Sub
+
+    ' The list of short cut keys from the menu shows the user's keys with their actions.
+    <Fact>
+    Public Sub TheShortCutKeysListTheUsersKeys()
+        Dim lobjUser As New User()
+        Dim lobjRows As New List(Of String)
+        lobjUser.Steps.AddRange({Menu("OpenKeyMap_Click"),
+            InWindow(Of KeyMaps.frmListShortCutKeys)(Sub(f) lobjRows.AddRange(CType(f.Controls.Find("ctlInheritedList", True)(0), ListView).Items.Cast(Of ListViewItem)().Select(Function(i) String.Join(" ", i.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(c) c.Text))))),
+            Function(m) True})
+        lobjUser.Run()
+        Assert.True(lobjUser.Finished)
+        Assert.Empty(lobjUser.Messages)
+        Assert.Contains("frmMDI Net Position F9", lobjRows)
+    End Sub
+
 End Class

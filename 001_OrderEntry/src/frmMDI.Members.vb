@@ -496,7 +496,7 @@ Partial Public Class frmMDI
     Private gobjEnqueueMessage As Object
     Private gobjIndicesById As Object
     Private Foreign_Market_Index As Object
-    Private FO_Market_wise_Price_Band_Identifier As Object
+    Private FO_Market_wise_Price_Band_Identifier As String = "FO_Market_wise_Price_Band_Identifier"
     Private gblnLowBandwidth As Boolean
     Private gblnCDSEMode As Boolean
     Private gobjListMBPBuySell_APP_DEFINED As Object

@@ -355,11 +355,13 @@ namespace TradingServer
 
         // Broadcast over HTTP: every value that is a feed message (OPEN|user|key|watch|scrips...,
         // OPENMBP|user|key|scrips, CLOSE..., CONNECT...) is applied to the caller's subscriptions;
-        // the reply is a status record followed by the queued feed lines (61 records).
+        // the reply is a status record followed by the queued feed lines (61 records), except to
+        // a lone subscription change, whose reply the client does not read.
         string Broadcast(Request r)
         {
             var session = r.Session;
             if (session == null) return Failed + "|Not logged in";
+            bool read = !r.Fields.Any(f => (f.Value ?? "").Trim().StartsWith("OPEN") || (f.Value ?? "").Trim().StartsWith("CLOSE")) || r.Fields.Any(f => (f.Value ?? "").Trim().StartsWith("CONNECT"));
             foreach (var field in r.Fields)
             {
                 var parts = (field.Value ?? "").Split('|');
@@ -376,7 +378,7 @@ namespace TradingServer
             lock (session)
             {
                 var lines = new List<string> { Ok };
-                while (session.Feed.Count > 0) lines.Add(session.Feed.Dequeue());
+                while (read && session.Feed.Count > 0) lines.Add(FeedLine(session.Feed.Dequeue()));
                 return string.Join("~", lines);
             }
         }

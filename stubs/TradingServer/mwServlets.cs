@@ -1,3 +1,4 @@
+extern alias SocketConnection;
 // The market watch requests of the main program's screens: the user's saved watches (the login's
 // records 2 and 3), the watch's fields and formulas offered when one is made, the making, editing,
 // loading and deleting of a watch, its default, and the scrips of its rows. Kept in memory per
@@ -59,6 +60,10 @@ namespace TradingServer
             servlets[MarketwatchConstants.URL_ADD_ARBITRAGE_MARKET_WATCH_TOKENS] = servlets["/AddArbitrageMarketWatchTokens"] = AddWatchRow;
             servlets[MarketwatchConstants.URL_DELETE_ARBITRAGE_MARKET_WATCH_TOKENS] = DeleteWatchRows;
         }
+
+        // A feed line as the client's message reader (SocketConnection's) takes it: the code, then
+        // the separator that its string table gives, then the fields.
+        static string FeedLine(string line) => line.Substring(0, line.IndexOf('|')) + SocketConnection::a.b.뻽() + line.Substring(line.IndexOf('|'));
 
         WatchUser WatchesOf(Session session)
         {

@@ -1,0 +1,95 @@
+Imports System.Windows.Forms
+Imports Xunit
+
+''' <summary>
+''' The market watch after the login: a watch made on the server with a scrip opens in the
+''' multi-leg window (its WinForms grid, 027's), which asks the feed for its scrips; the stand-in
+''' server's broadcast over HTTP (the program's settings) reaches the open watches through the
+''' main window's broadcast handler.
+''' </summary>
+Public Class mwTests
+
+    ' The requests the watch screens send: a single-leg watch showing the token and the last
+    ' price of its leg, then a row of one scrip (NIFTY future 35001, derivatives).
+    Private Shared Function MakeWatch(ByVal pstrName As String) As Integer
+        Dim lstrReply As String = modMDI.GetDataFromServer(Constants.MarketwatchConstants.URL_ADD_ARBITRAGE_MARKET_WATCH,
+            {Constants.MarketWatchBean.f_Name, Constants.MarketWatchBean.f_NoOfLegs, Constants.MarketWatchBean.f_Field4, Constants.MarketwatchConstants.PARAMNUMBEROFMARKETWATCHFIELDS,
+             Constants.MarketWatchFieldBean.f_FieldId & "0", Constants.MarketWatchFieldBean.f_LegId & "0", Constants.MarketWatchFieldBean.f_FMId & "0",
+             Constants.MarketWatchFieldBean.f_FieldId & "1", Constants.MarketWatchFieldBean.f_LegId & "1", Constants.MarketWatchFieldBean.f_FMId & "1", "", ""},
+            {pstrName, "1", "^2^2", "2", "1", "0", "0", "3", "0", "0", "", ""})
+        Dim lintId As Integer = CInt(New RecordSplitter.RecordHelper(lstrReply).getField(1, 0))
+        Dim lobjValues As New List(Of String) From {"1", lintId.ToString(), "2", "2", "35001", "NIFTY", "", "FUTIDX", "", "", "", "0", "0", "", ""}
+        modMDI.GetDataFromServer(Constants.MarketwatchConstants.URL_ADD_ARBITRAGE_MARKET_WATCH_TOKENS, lobjValues.Select(Function(v, i) "p" & i).ToArray(), lobjValues.ToArray())
+        Return lintId
+    End Function
+
+    ' A buy and a sell of the scrip at one price trade on the server, whose feed sends the
+    ' scrip's touchline to the sessions that asked for it.
+    Private Shared Sub Trade(ByVal pstrToken As String, ByVal pstrPrice As String)
+        For Each lstrSide As String In {Constants.General.BUY, Constants.General.SELL}
+            modMDI.GetDataFromServer(Constants.OrderConstants.URL_ADD_ORDER,
+                {Constants.OrderBean.f_BuySellIndicator, Constants.OrderBean.f_Volume, Constants.OrderBean.f_Price, Constants.OrderBean.f_Token, Constants.OrderBean.f_Exchange, Constants.OrderBean.f_Market, "", ""},
+                {lstrSide, "50", pstrPrice, pstrToken, "2", "2", "", ""})
+        Next
+    End Sub
+
+    ' A watch opened with a scrip shows the scrip's row; a trade of that scrip changes the row's
+    ' last price from the broadcast, while a trade of a scrip the watch does not hold changes
+    ' nothing.
+    <Fact>
+    Public Sub ABroadcastOfTheWatchsScripChangesItsRow()
+        Dim lobjWatch As frmMultiLegMW_1 = Nothing
+        Dim lstrBefore As String = Nothing, lstrAfterOther As String = Nothing, lstrAfter As String = Nothing
+        Dim lintStep As Integer = 0
+        Dim lobjClock As Diagnostics.Stopwatch = Nothing
+        Dim lobjError As Exception = Nothing
+        Using New ProgramRun.StandInSetup()
+            ProgramRun.LogIn("DEMO", "demo123", False,
+                Function(main, texts)
+                    Try
+                        Select Case lintStep
+                            Case 0
+                                ' As the watch list opens a multi-leg watch (frmMasters.OpenMarketWatch).
+                                Dim lintId As Integer = MakeWatch("Futures")
+                                lobjWatch = New frmMultiLegMW_1()
+                                lobjWatch.MarketWatchId = lintId
+                                lobjWatch.Text = "Futures"
+                                lobjWatch.MdiParent = main
+                                lobjWatch.Show()
+                                lobjWatch.LoadMultiLegMW(lintId)
+                                lstrBefore = lobjWatch.ctlMarketWatch.GetCellData(0, 1)
+                                Trade("35002", "99.50")
+                                lobjClock = Diagnostics.Stopwatch.StartNew()
+                                lintStep = 1
+                            Case 1
+                                If lobjClock.Elapsed.TotalSeconds < 3 Then Return False
+                                lstrAfterOther = lobjWatch.ctlMarketWatch.GetCellData(0, 1)
+                                Trade("35001", "105.25")
+                                lobjClock.Restart()
+                                lintStep = 2
+                            Case 2
+                                lstrAfter = lobjWatch.ctlMarketWatch.GetCellData(0, 1)
+                                If lstrAfter <> "10525" AndAlso lobjClock.Elapsed.TotalSeconds < 30 Then Return False
+                                ' The watch closes as the user closes it, its question answered like
+                                ' every other window that opens.
+                                main.BeginInvoke(New MethodInvoker(AddressOf lobjWatch.Close))
+                                lintStep = 3
+                            Case 3
+                                Return lobjWatch.IsDisposed OrElse lobjClock.Elapsed.TotalSeconds > 40
+                        End Select
+                    Catch ex As Exception
+                        lobjError = ex
+                        Return True
+                    End Try
+                    Return False
+                End Function)
+        End Using
+        Assert.Null(lobjError)
+        Assert.Equal(1, lobjWatch.ctlMarketWatch.MaxRow)
+        Assert.Equal("35001", lobjWatch.ctlMarketWatch.GetCellData(0, 0))
+        Assert.Equal("0", lstrBefore)
+        Assert.Equal("0", lstrAfterOther)
+        Assert.Equal("10525", lstrAfter)
+    End Sub
+
+End Class

@@ -113,6 +113,16 @@ Public NotInheritable Class ProgramRun
                 End If
             End Sub
         lobjTimer.Start()
+        ' Each run starts as the program's own process does: without the windows and books an earlier
+        ' run left (hidden windows that refuse to close would stop the program's exit), logged out and
+        ' with its main window not closing.
+        For Each lobjForm As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            lobjForm.Dispose()
+        Next
+        큕.Globals.gfrmOrders = Nothing : 큕.Globals.gfrmTrades = Nothing : 큕.Globals.gfrmNetPosition = Nothing
+        큕.Globals.FirstFloatingOrder = Nothing : 큕.Globals.SecondFloatingOrder = Nothing
+        If 큕.Globals.gobjLoginDetails IsNot Nothing Then 큕.Globals.gobjLoginDetails.LoginDone = False
+        gblnMDIClosing = False
         Try
             GetType(frmLogin).Assembly.EntryPoint.Invoke(Nothing, Nothing)
         Finally

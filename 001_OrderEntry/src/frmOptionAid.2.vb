@@ -418,9 +418,7 @@ Partial Public Class frmOptionAid
             objcalculator.StrikePrice = CDbl(txtUserStrikePrice.Text.ToString())
             objcalculator.DividentYield = pnumUserDividendYield
             objcalculator.IntrestRate = pnumUserIntrestRate
-            ' Time to expiry comes from the days text box here, whereas EvaluateLTAndIV recomputes
-            ' it from the contract's expiry date. The rates here are always the pnumUser values,
-            ' never the user input boxes.
+            ' The rates here are always the pnumUser values, never the user input boxes.
             objcalculator.TimeToExpiry = CDbl(txtDaysToExpiry.Text.ToString())
             objcalculator.ActualValue = dblActualCallValue
 
@@ -472,7 +470,7 @@ Partial Public Class frmOptionAid
             Else
                 objcalculator.IntrestRate = pnumUserIntrestRate
             End If
-            objcalculator.TimeToExpiry = MultiLegMW.CalculatorUtils.CalculateDay(CDate(ContractSelector.ExpiryDate))
+            objcalculator.TimeToExpiry = CDbl(txtDaysToExpiry.Text.ToString())
             If Not IsResetCall Then
 
                 objcalculator.ActualValue = dblActualLastTradeValue
@@ -527,6 +525,14 @@ Partial Public Class frmOptionAid
     End Sub
 
 
+
+    ''' <summary>
+    ''' The calculate button: prices the call and the put, with their Greeks, from the boxes (spot,
+    ''' strike, days to expiry, rate, volatility) without solving the volatility.
+    ''' </summary>
+    Private Sub btnCalulate_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCalulate.Click
+        EvaluateLTAndIV(0, True)
+    End Sub
 
     Private Sub ResetEditableValues()
         ' The last-trade labels show the not-available text. The other fields show the format

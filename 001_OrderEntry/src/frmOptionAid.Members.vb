@@ -93,13 +93,21 @@ Partial Class frmOptionAid
     Friend Sub InvokeUpdateSpotPrice(Optional ByVal p1 As Object = Nothing)
     End Sub
 
-    Friend WithEvents lblBSValue As New GUI.cmpLabel
+    Friend ReadOnly Property lblBSValue As Label
+        Get
+            Return txtCallFairValue
+        End Get
+    End Property
 
     Friend WithEvents lblBSValueOfLTP As New GUI.cmpLabel
 
     Friend WithEvents lblEquitySpotPrice As New GUI.cmpLabel
 
-    Friend WithEvents lblPEBSValue As New GUI.cmpLabel
+    Friend ReadOnly Property lblPEBSValue As Label
+        Get
+            Return txtPutFairValue
+        End Get
+    End Property
 
     Friend WithEvents lblPEBSValueOfLTP As New GUI.cmpLabel
 
@@ -182,9 +190,19 @@ Partial Class frmOptionAid
 
     Friend pnumUserDividendYield As Object
 
-    Friend pnumUserIntrestRate As Object
+    ''' <summary>The user's interest rate for implied volatility (the user setting).</summary>
+    Friend ReadOnly Property pnumUserIntrestRate As Integer
+        Get
+            Return gintIntrestRate
+        End Get
+    End Property
 
-    Friend pobjGetData As Object
+    ''' <summary>The session's data object (user id, login key).</summary>
+    Friend ReadOnly Property pobjGetData As DataForStocks.GetDataForStocks
+        Get
+            Return gobjGetDataForStocks
+        End Get
+    End Property
 
     Friend Sub PopulateTables(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
     End Sub
@@ -207,7 +225,11 @@ Partial Class frmOptionAid
 
     Friend WithEvents rbtnTheta As New GUI.cmpCheckbox
 
-    Friend WithEvents rbtnUserInput As New GUI.cmpCheckbox
+    Friend ReadOnly Property rbtnUserInput As RadioButton
+        Get
+            Return rdoManual
+        End Get
+    End Property
 
     Friend WithEvents rbtnVega As New GUI.cmpCheckbox
 
@@ -248,7 +270,11 @@ Partial Class frmOptionAid
 
     Friend WithEvents tbLTPProbbablility As New GUI.cmpTextbox
 
-    Friend tbncntl As Object
+    Friend ReadOnly Property tbncntl As GUI.cmpTabControl
+        Get
+            Return tbpMain
+        End Get
+    End Property
 
     Friend tcVirtualPrice As Object
 
@@ -284,32 +310,74 @@ Partial Class frmOptionAid
 
     Friend trkSpotPrice As Object
 
-    Friend WithEvents txtDaysToExpiry As New GUI.cmpTextbox
+    Friend ReadOnly Property txtDaysToExpiry As GUI.cmpTextbox
+        Get
+            Return txtExpDays
+        End Get
+    End Property
 
-    Friend WithEvents txtDividendYield As New NumericUpDown
+    Friend ReadOnly Property txtDividendYield As NumericUpDown
+        Get
+            Return nudDivRate
+        End Get
+    End Property
 
-    Friend WithEvents txtImpliedVolatility As New NumericUpDown
+    Friend ReadOnly Property txtImpliedVolatility As NumericUpDown
+        Get
+            Return nudVolatility
+        End Get
+    End Property
 
-    Friend WithEvents txtIntrestRate As New NumericUpDown
+    Friend ReadOnly Property txtIntrestRate As NumericUpDown
+        Get
+            Return nudIntRate
+        End Get
+    End Property
 
-    Friend WithEvents txtSpotPrice As New NumericUpDown
+    Friend ReadOnly Property txtSpotPrice As NumericUpDown
+        Get
+            Return nudAssetPrice
+        End Get
+    End Property
 
     Friend WithEvents txtStrikePriceHead As New GUI.cmpTextbox
 
-    Friend WithEvents txtUserDaysToExpiry As New GUI.cmpTextbox
+    Friend ReadOnly Property txtUserDaysToExpiry As GUI.cmpTextbox
+        Get
+            Return txtExpDays
+        End Get
+    End Property
 
-    Friend WithEvents txtUserDividendYield As New NumericUpDown
+    Friend ReadOnly Property txtUserDividendYield As NumericUpDown
+        Get
+            Return nudDivRate
+        End Get
+    End Property
 
-    Friend WithEvents txtUserInterestRate As New NumericUpDown
+    Friend ReadOnly Property txtUserInterestRate As NumericUpDown
+        Get
+            Return nudIntRate
+        End Get
+    End Property
 
-    Friend WithEvents txtUserSpotPrice As New NumericUpDown
+    Friend ReadOnly Property txtUserSpotPrice As NumericUpDown
+        Get
+            Return nudAssetPrice
+        End Get
+    End Property
 
-    Friend WithEvents txtUserStrikePrice As New GUI.cmpTextbox
+    Friend ReadOnly Property txtUserStrikePrice As GUI.cmpTextbox
+        Get
+            Return txtStrikePrice
+        End Get
+    End Property
 
     Friend Sub UnSubscribeData(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
     End Sub
 
-    Friend Sub UpdateFields(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
+    ''' <summary>Shows the value in the field.</summary>
+    Friend Sub UpdateFields(ByVal pobjField As Control, ByVal pobjValue As Object)
+        pobjField.Text = CStr(pobjValue)
     End Sub
 
     Friend WithEvents vPaper As New GUI.cmpTextbox

@@ -277,4 +277,72 @@ Partial Public Class frmOptionAid
     Private Declare Function SetFocus Lib "user32" (ByVal hWnd As IntPtr) As IntPtr
 #End Region
 
+    Public Sub New()
+        InitializeComponent()
+        AddHandler Me.Load, AddressOf cmpForm_Load
+    End Sub
+
+    ''' <summary>
+    ''' The calculator page: the exchange and market, the strike, days to expiry, interest rate,
+    ''' dividend yield, underlying price and volatility boxes (each number with its slider), the
+    ''' manual and real time switch and the calculate button; beside them the call's and the put's
+    ''' fair values and Greeks.
+    ''' </summary>
+    <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Me.tbpMain = New GUI.cmpTabControl() : Me.TabPage1 = New GUI.cmpTabPage()
+        Me.tblpmain = New System.Windows.Forms.TableLayoutPanel()
+        Me.gbInputValue = New GUI.cmpGroupBox() : Me.tblpInputdata = New System.Windows.Forms.TableLayoutPanel()
+        Me.grpOutputValue = New GUI.cmpGroupBox() : Me.tblpOutputValue = New System.Windows.Forms.TableLayoutPanel()
+        Me.lblExchange = New GUI.cmpLabel() : Me.cboExchange = New GUI.cmpCombobox()
+        Me.lblMarket = New GUI.cmpLabel() : Me.cboMarket = New GUI.cmpCombobox()
+        Me.lblStrikePrice = New GUI.cmpLabel() : Me.txtStrikePrice = New GUI.cmpTextbox()
+        Me.lblExpDate = New GUI.cmpLabel() : Me.txtExpDays = New GUI.cmpTextbox()
+        Me.lblIntRate = New GUI.cmpLabel() : Me.nudIntRate = New NumericUpDown() : Me.tkbIntRate = New TrackBar()
+        Me.llblDivident = New LinkLabel() : Me.nudDivRate = New NumericUpDown() : Me.tkbDivRate = New TrackBar()
+        Me.lblAssetPrice = New GUI.cmpLabel() : Me.nudAssetPrice = New NumericUpDown() : Me.tkbAssetPrice = New TrackBar()
+        Me.lblVolatility = New GUI.cmpLabel() : Me.nudVolatility = New NumericUpDown() : Me.tkbVolatility = New TrackBar()
+        Me.grpAutoManual = New GUI.cmpGroupBox() : Me.rdoManual = New RadioButton() : Me.rdoRealTime = New RadioButton()
+        Me.btnCalulate = New GUI.cmpButton()
+        Me.lblCallValue = New GUI.cmpLabel() : Me.lblPutValue = New GUI.cmpLabel()
+        Me.lblFairValue = New GUI.cmpLabel() : Me.txtCallFairValue = New Label() : Me.txtPutFairValue = New Label()
+        Me.lblGreeks = New GUI.cmpLabel()
+        Me.txtCallDelta = New Label() : Me.txtPutDelta = New Label() : Me.txtCallGamma = New Label() : Me.txtPutGamma = New Label()
+        Me.txtCallVega = New Label() : Me.txtPutVega = New Label() : Me.txtCallTheta = New Label() : Me.txtPutTheta = New Label()
+        Me.txtCallRho = New Label() : Me.txtPutRho = New Label()
+        Me.SuspendLayout()
+        Me.lblExchange.Text = "Exchange" : Me.lblMarket.Text = "Market" : Me.lblStrikePrice.Text = "Strike Price"
+        Me.lblExpDate.Text = "Days to Expiry" : Me.lblIntRate.Text = "Interest Rate %" : Me.llblDivident.Text = "Dividend Yield %"
+        Me.lblAssetPrice.Text = "Underlying Price" : Me.lblVolatility.Text = "Volatility %"
+        Me.cboExchange.DropDownStyle = ComboBoxStyle.DropDownList : Me.cboMarket.DropDownStyle = ComboBoxStyle.DropDownList
+        For Each lobjNumber As NumericUpDown In {nudIntRate, nudDivRate, nudAssetPrice, nudVolatility}
+            lobjNumber.DecimalPlaces = 2 : lobjNumber.Maximum = 100
+        Next
+        Me.nudAssetPrice.Maximum = 10000000 : Me.nudVolatility.Maximum = 500
+        Me.tkbIntRate.Maximum = 100 : Me.tkbDivRate.Maximum = 100 : Me.tkbAssetPrice.Maximum = 10000000 : Me.tkbVolatility.Maximum = 500
+        Me.rdoManual.Text = "Manual" : Me.rdoRealTime.Text = "Real Time" : Me.rdoManual.Checked = True
+        Me.rdoManual.Location = New Point(6, 16) : Me.rdoRealTime.Location = New Point(110, 16)
+        Me.grpAutoManual.Controls.AddRange({rdoManual, rdoRealTime}) : Me.grpAutoManual.Height = 42
+        Me.btnCalulate.Text = "Calculate"
+        Me.tblpInputdata.ColumnCount = 3 : Me.tblpInputdata.Dock = DockStyle.Fill
+        Me.tblpInputdata.Controls.AddRange({lblExchange, cboExchange, New Label(), lblMarket, cboMarket, New Label(), lblStrikePrice, txtStrikePrice, New Label(),
+            lblExpDate, txtExpDays, New Label(), lblIntRate, nudIntRate, tkbIntRate, llblDivident, nudDivRate, tkbDivRate,
+            lblAssetPrice, nudAssetPrice, tkbAssetPrice, lblVolatility, nudVolatility, tkbVolatility, grpAutoManual, btnCalulate})
+        Me.gbInputValue.Text = "Input" : Me.gbInputValue.Dock = DockStyle.Fill : Me.gbInputValue.Controls.Add(Me.tblpInputdata)
+        Me.lblCallValue.Text = "Call" : Me.lblPutValue.Text = "Put" : Me.lblFairValue.Text = "Fair Value" : Me.lblGreeks.Text = "Delta / Gamma / Vega / Theta / Rho"
+        Me.tblpOutputValue.ColumnCount = 3 : Me.tblpOutputValue.Dock = DockStyle.Fill
+        Me.tblpOutputValue.Controls.AddRange({New Label(), lblCallValue, lblPutValue, lblFairValue, txtCallFairValue, txtPutFairValue, lblGreeks, txtCallDelta, txtPutDelta,
+            New Label(), txtCallGamma, txtPutGamma, New Label(), txtCallVega, txtPutVega, New Label(), txtCallTheta, txtPutTheta, New Label(), txtCallRho, txtPutRho})
+        Me.grpOutputValue.Text = "Output" : Me.grpOutputValue.Dock = DockStyle.Fill : Me.grpOutputValue.Controls.Add(Me.tblpOutputValue)
+        Me.tblpmain.ColumnCount = 2 : Me.tblpmain.Dock = DockStyle.Fill
+        Me.tblpmain.Controls.Add(Me.gbInputValue, 0, 0) : Me.tblpmain.Controls.Add(Me.grpOutputValue, 1, 0)
+        Me.TabPage1.Text = "Calculator" : Me.TabPage1.Controls.Add(Me.tblpmain)
+        Me.tbpMain.Dock = DockStyle.Fill : Me.tbpMain.TabPages.Add(Me.TabPage1)
+        Me.ClientSize = New Size(760, 440)
+        Me.Controls.Add(Me.tbpMain)
+        Me.Name = "frmOptionAid"
+        Me.Text = "Option Calculator"
+        Me.ResumeLayout(False)
+    End Sub
+
 End Class

@@ -1,0 +1,39 @@
+Imports System.Windows.Forms
+Imports Xunit
+
+''' <summary>
+''' The option tools of the main window, each from the handler its menu item calls, against the
+''' stand-in trading server.
+''' </summary>
+Public Class optTests
+
+    ' The user opens the option calculator from its menu item, types the underlying price, the
+    ' strike, the days to expiry, the interest rate and the volatility into its boxes and presses
+    ' Calculate: the window shows the call's and the put's fair values and the call's delta.
+    <Fact>
+    Public Sub TheOptionCalculatorShowsThePricesOfTheValuesTyped()
+        Dim lobjShown As New List(Of String)
+        Dim lintTicks As Integer
+        Using New ProgramRun.StandInSetup()
+            ProgramRun.LogIn("DEMO", "demo123", False,
+                Function(pobjMain, pobjTexts)
+                    lintTicks += 1
+                    If lintTicks = 1 Then
+                        GetType(frmMDI).GetMethod("mntOptionsCalculator_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(pobjMain, Nothing)
+                    End If
+                    Dim lobjAid As frmOptionAid = Application.OpenForms.OfType(Of frmOptionAid)().FirstOrDefault(Function(f) f.Visible)
+                    If lobjAid Is Nothing Then Return lintTicks > 50
+                    lobjAid.nudAssetPrice.Value = 1000
+                    lobjAid.txtStrikePrice.Text = "1050"
+                    lobjAid.txtExpDays.Text = "45"
+                    lobjAid.nudIntRate.Value = 8
+                    lobjAid.nudVolatility.Value = 25
+                    lobjAid.btnCalulate.PerformClick()
+                    lobjShown.AddRange({lobjAid.txtCallFairValue.Text, lobjAid.txtPutFairValue.Text, lobjAid.txtCallDelta.Text})
+                    Return True
+                End Function)
+        End Using
+        Assert.Equal({"19.31", "59.00", "0.3447"}, lobjShown)
+    End Sub
+
+End Class

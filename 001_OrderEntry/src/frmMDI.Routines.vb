@@ -244,8 +244,23 @@ Partial Public Class frmMDI
         큕.Globals.gfrmOrders.Owner = Me
         큕.Globals.gfrmOrders.OpenOrderList(e)
     End Sub
+    ''' <summary>
+    ''' Opens 026's option chain window over the main window, the one the index feed updates
+    ''' (mobjOptionChain); a window already made is shown again.
+    ''' </summary>
     Private Sub OpenOptionChain()
-        NoWindow("OptionChain")
+        Try
+            If mobjOptionChain Is Nothing Then
+                mobjOptionChain = New CommonFrontEnd.View.Option_Chain.OptionChain()
+                System.Windows.Forms.Integration.ElementHost.EnableModelessKeyboardInterop(mobjOptionChain)
+                Dim objInteropHelper As New System.Windows.Interop.WindowInteropHelper(mobjOptionChain)
+                objInteropHelper.Owner = Me.Handle
+            End If
+            mobjOptionChain.Show()
+            mobjOptionChain.Activate()
+        Catch ex As Exception
+            Logger.WriteLog("OpenOptionChain : " & ex.Message)
+        End Try
     End Sub
     Private Sub ShowOptionSnapQuote(ByVal pobjSender As Object, ByVal e As Object)
         NoWindow("OptionSnapQuote")

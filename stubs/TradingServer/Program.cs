@@ -97,6 +97,7 @@ namespace TradingServer
             AddMarketInfoServlets();
             AddReportAndAdminServlets();
             AddSpecialOrderServlets();
+            AddOptionToolServlets();
             market.Changed += Publish;
         }
 
@@ -107,6 +108,7 @@ namespace TradingServer
         partial void AddMarketInfoServlets();
         partial void AddReportAndAdminServlets();
         partial void AddSpecialOrderServlets();
+        partial void AddOptionToolServlets();
 
         public void Start(int port)
         {

@@ -325,20 +325,25 @@ Partial Public Class frmOptionAid
         Me.grpAutoManual.Controls.AddRange({rdoManual, rdoRealTime}) : Me.grpAutoManual.Height = 42
         Me.btnCalulate.Text = "Calculate"
         Me.tblpInputdata.ColumnCount = 3 : Me.tblpInputdata.Dock = DockStyle.Fill
+        Me.tblpInputdata.ColumnStyles.Add(New ColumnStyle(SizeType.Absolute, 110)) : Me.tblpInputdata.ColumnStyles.Add(New ColumnStyle(SizeType.Absolute, 130))
+        Me.tblpInputdata.ColumnStyles.Add(New ColumnStyle(SizeType.Percent, 100))
         Me.tblpInputdata.Controls.AddRange({lblExchange, cboExchange, New Label(), lblMarket, cboMarket, New Label(), lblStrikePrice, txtStrikePrice, New Label(),
             lblExpDate, txtExpDays, New Label(), lblIntRate, nudIntRate, tkbIntRate, llblDivident, nudDivRate, tkbDivRate,
             lblAssetPrice, nudAssetPrice, tkbAssetPrice, lblVolatility, nudVolatility, tkbVolatility, grpAutoManual, btnCalulate})
+        Me.tblpInputdata.SetColumnSpan(Me.grpAutoManual, 2) : Me.grpAutoManual.Width = 230
         Me.gbInputValue.Text = "Input" : Me.gbInputValue.Dock = DockStyle.Fill : Me.gbInputValue.Controls.Add(Me.tblpInputdata)
-        Me.lblCallValue.Text = "Call" : Me.lblPutValue.Text = "Put" : Me.lblFairValue.Text = "Fair Value" : Me.lblGreeks.Text = "Delta / Gamma / Vega / Theta / Rho"
+        Me.lblCallValue.Text = "Call" : Me.lblPutValue.Text = "Put" : Me.lblFairValue.Text = "Fair Value" : Me.lblGreeks.Text = "Delta"
         Me.tblpOutputValue.ColumnCount = 3 : Me.tblpOutputValue.Dock = DockStyle.Fill
         Me.tblpOutputValue.Controls.AddRange({New Label(), lblCallValue, lblPutValue, lblFairValue, txtCallFairValue, txtPutFairValue, lblGreeks, txtCallDelta, txtPutDelta,
-            New Label(), txtCallGamma, txtPutGamma, New Label(), txtCallVega, txtPutVega, New Label(), txtCallTheta, txtPutTheta, New Label(), txtCallRho, txtPutRho})
+            New Label() With {.Text = "Gamma"}, txtCallGamma, txtPutGamma, New Label() With {.Text = "Vega"}, txtCallVega, txtPutVega,
+            New Label() With {.Text = "Theta"}, txtCallTheta, txtPutTheta, New Label() With {.Text = "Rho"}, txtCallRho, txtPutRho})
         Me.grpOutputValue.Text = "Output" : Me.grpOutputValue.Dock = DockStyle.Fill : Me.grpOutputValue.Controls.Add(Me.tblpOutputValue)
         Me.tblpmain.ColumnCount = 2 : Me.tblpmain.Dock = DockStyle.Fill
+        Me.tblpmain.ColumnStyles.Add(New ColumnStyle(SizeType.Percent, 60)) : Me.tblpmain.ColumnStyles.Add(New ColumnStyle(SizeType.Percent, 40))
         Me.tblpmain.Controls.Add(Me.gbInputValue, 0, 0) : Me.tblpmain.Controls.Add(Me.grpOutputValue, 1, 0)
         Me.TabPage1.Text = "Calculator" : Me.TabPage1.Controls.Add(Me.tblpmain)
         Me.tbpMain.Dock = DockStyle.Fill : Me.tbpMain.TabPages.Add(Me.TabPage1)
-        Me.ClientSize = New Size(760, 440)
+        Me.ClientSize = New Size(820, 480)
         Me.Controls.Add(Me.tbpMain)
         Me.Name = "frmOptionAid"
         Me.Text = "Option Calculator"

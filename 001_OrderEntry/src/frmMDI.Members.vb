@@ -386,7 +386,6 @@ Partial Public Class frmMDI
     Private g_objClientMessagesObject As GUI.frmClientMessages
     Private g_objTransDataSet As Object
     Private g_objMultiLegContainer As Object
-    Private g_objSecuritySearchObject As Object
     Private g_objDerivativeOptionsSearch As Object
     Private g_frmMarketStatisticsObject As Search.frmMarketStatistics
     Private g_blnIsAdminApplication As Object

@@ -438,6 +438,17 @@ Public Class MyContractFieldController
             mobjContractColl.Add(New ContractField(1, 10, "Denominator", "-999"))
             'End ITP Changes
 
+            ' The equity securities of ZALVITRO and NSE stand in one table, Securities (the columns
+            ' of SecurityBean), with the ZALVITRO scrip code and the NSE token in their own columns.
+            For Each lobjEquity As KeyValuePair(Of Integer, String) In {New KeyValuePair(Of Integer, String)(1, Constants.SearchConstants.PARAMSCRIPTCODE), New KeyValuePair(Of Integer, String)(2, Constants.NSESecurityBean.f_Token)}
+                mobjContractColl.Add(New ContractField(lobjEquity.Key, 1, "TableName", "Securities"))
+                mobjContractColl.Add(New ContractField(lobjEquity.Key, 1, "ID", Constants.SecurityBean.f_Id))
+                mobjContractColl.Add(New ContractField(lobjEquity.Key, 1, "Token", lobjEquity.Value))
+                mobjContractColl.Add(New ContractField(lobjEquity.Key, 1, "Symbol", Constants.SecurityBean.f_Symbol))
+                mobjContractColl.Add(New ContractField(lobjEquity.Key, 1, "SERIES", Constants.SecurityBean.f_Series))
+                mobjContractColl.Add(New ContractField(lobjEquity.Key, 1, "Name", Constants.SecurityBean.f_CompanyName))
+            Next
+
         Catch ex As Exception
             Trace.WriteLine("Error in Initialize MyContractFieldCollection : " + ex.Message)
         End Try

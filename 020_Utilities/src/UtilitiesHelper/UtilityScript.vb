@@ -28,7 +28,7 @@ Namespace UtilitiesHelper
             {"4|3", "NMCEContract"}, {"2|4", "NSECurrencyContract"}, {"8|3", "DGCXContract"},
             {"7|4", "ZALVITROCurrencyContract"}, {"1|6", "SLBContract"}, {"1|8", "BOND"},
             {"1|9", "DEBTT0Contract"}, {"1|10", "ITPContract"},
-            {"2|200", "NSEContract"}, {"2|400", "NSECurrencyContract"}}
+            {"2|200", "NSEContract"}, {"2|400", "NSECurrencyContract"}, {"1|1", "ZALVITROSecurity"}, {"2|1", "NSESecurity"}}
 
         Private Sub New()
             InitializeCollections()

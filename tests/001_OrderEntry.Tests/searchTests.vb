@@ -78,4 +78,25 @@ Public Class searchTests
         End Using
     End Sub
 
+    ' A symbol of which the server finds no security: the search shows the server's answer and
+    ' lists nothing.
+    <Fact>
+    Public Sub TheSecuritySearchShowsTheServersAnswerWhenItFindsNoSecurity()
+        Using lobjSetup As New ProgramRun.StandInSetup()
+            Trade(lobjSetup.Port, "500 ACME")
+            Dim lobjSearch As Search.frmSecurity = Nothing
+            Dim lobjTexts As List(Of String) = ProgramRun.LogIn("DEMO", "demo123", False,
+                Function(pobjMain, pobjTexts)
+                    If lobjSearch IsNot Nothing Then Return Application.OpenForms.Cast(Of Form)().Any(Function(f) f.Modal)
+                    Menu(pobjMain, "SecurityAndContractsAnalysisToolStripMenuItem_Click")
+                    lobjSearch = Application.OpenForms.OfType(Of Search.frmSecurity)().First()
+                    Control(Of Control)(lobjSearch, "cmbSymbols").Text = "zz"
+                    lobjSearch.BeginInvoke(New System.Action(AddressOf Control(Of Button)(lobjSearch, "btnSearchSymbols").PerformClick))
+                    Return False
+                End Function)
+            Assert.Contains(lobjTexts, Function(t) t.Contains(Constants.SearchConstants.NO_SECURITY_EXISTS))
+            Assert.Equal(0, Control(Of ListView)(lobjSearch, "lstvwSecurities").Items.Count)
+        End Using
+    End Sub
+
 End Class

@@ -98,6 +98,7 @@ namespace TradingServer
             AddReportAndAdminServlets();
             AddSpecialOrderServlets();
             AddOptionToolServlets();
+            AddSearchServlets();
             market.Changed += Publish;
         }
 
@@ -109,6 +110,7 @@ namespace TradingServer
         partial void AddReportAndAdminServlets();
         partial void AddSpecialOrderServlets();
         partial void AddOptionToolServlets();
+        partial void AddSearchServlets();
 
         public void Start(int port)
         {

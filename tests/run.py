@@ -3,7 +3,8 @@
 console runner's JSON reporter and counts the results from its event lines. Mono can hang while it
 unloads a test AppDomain that started timer threads, after all tests have reported: once every test
 collection has finished and the runner stays quiet, it is stopped. A test that starts and never
-reports (a crash) counts as failed. Prints "N passed, N failed"; exits 1 on any failure."""
+reports (a crash) counts as failed. Mono's native graphics library can abort the runner now and then
+(a native crash report in its output, no exit): the runner is then stopped and the assembly run once more. Prints "N passed, N failed"; exits 1 on any failure."""
 import glob, json, os, subprocess, sys, time
 
 RUNNER = glob.glob(os.path.expanduser('~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe'))[0]
@@ -14,21 +15,26 @@ for dll in sorted(glob.glob('tests/*.Tests/bin/Debug/net48/*.Tests.dll')):
     if only and not any(o in dll for o in only):
         continue
     print('== ' + name, flush=True)
-    out = open('/tmp/xunit-%s-%d.json' % (name, os.getpid()), 'w+')
-    p = subprocess.Popen(['mono', RUNNER, dll, '-noshadow', '-nologo', '-parallel', 'none', '-json'],
-                         stdout=out, stderr=subprocess.STDOUT)
-    start = last = time.time(); size = 0
-    while p.poll() is None:
-        time.sleep(1)
-        now = time.time()
-        if os.path.getsize(out.name) != size:
-            size, last = os.path.getsize(out.name), now
-        text = open(out.name, errors='replace').read()
-        done = text.count('"testCollectionStarting"') and \
-            text.count('"testCollectionStarting"') == text.count('"testCollectionFinished"')
-        if (done and now - last > 15) or now - start > 900:
-            p.kill()
-    p.wait()
+    for attempt in (1, 2):
+        out = open('/tmp/xunit-%s-%d.json' % (name, os.getpid()), 'w+')
+        p = subprocess.Popen(['mono', RUNNER, dll, '-noshadow', '-nologo', '-parallel', 'none', '-json'],
+                             stdout=out, stderr=subprocess.STDOUT)
+        start = last = time.time(); size = 0; crashed = False
+        while p.poll() is None:
+            time.sleep(1)
+            now = time.time()
+            if os.path.getsize(out.name) != size:
+                size, last = os.path.getsize(out.name), now
+            text = open(out.name, errors='replace').read()
+            done = text.count('"testCollectionStarting"') and \
+                text.count('"testCollectionStarting"') == text.count('"testCollectionFinished"')
+            crashed = 'Native Crash Reporting' in text
+            if ((done or crashed) and now - last > 15) or now - start > 900:
+                p.kill()
+        p.wait()
+        if not crashed:
+            break
+        print('  the runner crashed in native code; running the assembly again', flush=True)
     ev = {'testStarting': 0, 'testPassed': 0, 'testFailed': 0, 'testSkipped': 0}
     for line in open(out.name, errors='replace'):
         line = line.strip().lstrip('\ufeff')

@@ -178,6 +178,12 @@ Partial Public Class frmMDI
         큕.Globals.IsLogin = False
         If 큕.Globals.gobjLoginDetails IsNot Nothing Then 큕.Globals.gobjLoginDetails.LoginDone = False
         SetGlobalValuesToDefault()
+        ' The books of the session end with it: the next login makes them anew for its user.
+        For Each strKey As String In {StringTable.KeyOrders, StringTable.KeyTrades, StringTable.KeyNetPosition}
+            If TypeOf 큕.Globals.ghtOpenWindows(strKey) Is Form Then CType(큕.Globals.ghtOpenWindows(strKey), Form).Dispose()
+            큕.Globals.ghtOpenWindows.Remove(strKey)
+        Next
+        큕.Globals.gfrmOrders = Nothing : 큕.Globals.gfrmTrades = Nothing : 큕.Globals.gfrmNetPosition = Nothing
         Select Case pintMode
             Case LOG_OUT.AFTER_LOGIN_SHOW_LOGIN
                 Dim objLogin As New frmLogin()

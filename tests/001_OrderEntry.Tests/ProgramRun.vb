@@ -84,6 +84,7 @@ Public NotInheritable Class ProgramRun
         Dim lobjTexts As New List(Of String)
         Dim lblnPressed, lblnShown As Boolean
         Dim lobjMain As frmMDI = Nothing
+        Dim lobjPressed As frmLogin = Nothing   ' the login last filled: a log-out brings up another
         Dim lobjClock As Stopwatch = Stopwatch.StartNew()
         Dim lobjTimer As New Timer() With {.Interval = 100}
         AddHandler lobjTimer.Tick,
@@ -103,8 +104,8 @@ Public NotInheritable Class ProgramRun
                 ElseIf lobjOther IsNot Nothing Then
                     lobjTexts.Add(String.Join(" ", Texts(lobjOther)))
                     Buttons(lobjOther).First().PerformClick()
-                ElseIf lobjLogin IsNot Nothing AndAlso Not lblnPressed Then
-                    lblnPressed = True
+                ElseIf lobjLogin IsNot Nothing AndAlso lobjLogin IsNot lobjPressed Then
+                    lblnPressed = True : lobjPressed = lobjLogin
                     lobjLogin.txtLoginId.Text = pstrLoginId
                     lobjLogin.txtPassword.Text = pstrPassword
                     lobjLogin.txtTransactionPassword.Text = "tx123"

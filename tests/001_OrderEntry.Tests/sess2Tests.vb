@@ -62,4 +62,48 @@ Public Class sess2Tests
         Assert.True(lobjClock.Elapsed.TotalMinutes < 2)
     End Sub
 
+    ' About opens with the provider's link; tiling from the ribbon sets the open windows side by side, then one below the
+    ' other.
+    <Fact>
+    Public Sub AboutOpensAndTheRibbonTilesTheOpenWindows()
+        Dim lintStep As Integer
+        Dim lstrAbout As String = Nothing
+        Dim lobjSideBySide, lobjStacked As List(Of Drawing.Rectangle)
+        Using New ProgramRun.StandInSetup()
+            ProgramRun.LogIn("DEMO", "demo123", False,
+                Function(m, t)
+                    Select Case lintStep
+                        Case 0
+                            Ribbon(m, "mntAbout_Click") : lintStep = 1
+                        Case 1
+                            Dim lobjAbout As frmAbout = Application.OpenForms.OfType(Of frmAbout)().FirstOrDefault(Function(f) f.Visible)
+                            If lobjAbout IsNot Nothing Then
+                                lstrAbout = String.Join(" ", ProgramRun.Texts(lobjAbout))
+                                lobjAbout.btnOk.PerformClick() : lintStep = 2
+                            End If
+                        Case 2
+                            Ribbon(m, "mntStatus_Click") : Ribbon(m, "mntFeedback_Click") : lintStep = 3
+                        Case 3
+                            If m.MdiChildren.Length >= 2 Then Ribbon(m, "mntTileVertical_Click") : lintStep = 4
+                        Case 4
+                            lobjSideBySide = m.MdiChildren.Select(Function(f) f.Bounds).ToList()
+                            Ribbon(m, "mntTileHorizontal_Click") : lintStep = 5
+                        Case 5
+                            lobjStacked = m.MdiChildren.Select(Function(f) f.Bounds).ToList()
+                            Return True
+                    End Select
+                    Return False
+                End Function)
+        End Using
+        Assert.Equal(5, lintStep)
+        Assert.Contains(GUI.Constants.WEB_SITE_LINK_NAME, lstrAbout)
+        ' Side by side: one row, each window half the width; one below the other: one column.
+        Assert.Equal(2, lobjSideBySide.Count)
+        Assert.Equal(lobjSideBySide(0).Top, lobjSideBySide(1).Top)
+        Assert.NotEqual(lobjSideBySide(0).Left, lobjSideBySide(1).Left)
+        Assert.Equal(lobjStacked(0).Left, lobjStacked(1).Left)
+        Assert.NotEqual(lobjStacked(0).Top, lobjStacked(1).Top)
+        Assert.True(lobjStacked(0).Width > lobjSideBySide(0).Width)
+    End Sub
+
 End Class

@@ -426,7 +426,7 @@ Partial Public Class frmMDI
             mobjReConnectTimer = New System.Windows.Forms.Timer
             mobjReConnectTimer.Interval = RECONNECT_DISABLE_TIME
             AddHandler mobjReConnectTimer.Tick, AddressOf ReconnectTimer_Tick
-            If lblnReConnectSharedTimer = False Then
+            If lblnReConnectSharedTimer = False AndAlso objMyMenuUserControl IsNot Nothing Then
                 Call objMyMenuUserControl.EnableDisableReconnect(False)
             End If
             ' Without multi-leg reconnect, the global timer is stopped through its stop flag and
@@ -463,7 +463,7 @@ Partial Public Class frmMDI
     ''' for one interval.
     ''' </summary>
     Private Sub ReconnectTimer_Tick(ByVal e As System.Object, ByVal m As System.EventArgs)
-        If lblnReConnectSharedTimer = False Then
+        If lblnReConnectSharedTimer = False AndAlso objMyMenuUserControl IsNot Nothing Then
             Call objMyMenuUserControl.EnableDisableReconnect(True)
         End If
         If Not mobjReConnectTimer Is Nothing Then

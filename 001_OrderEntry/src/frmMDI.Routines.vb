@@ -440,6 +440,7 @@ Partial Public Class frmMDI
     Private Sub OnMenuLoaded()
         If ucMenu IsNot Nothing Then Exit Sub
         ucMenu = UserControl11
+        objMyMenuUserControl = UserControl11
         InitializeMenu()
     End Sub
     Private Sub OnSignalStrengthLoaded()

@@ -113,8 +113,11 @@ Partial Public Class frmMDI
             Logger.WriteLog("NewsPlus : " & ex.Message)
         End Try
     End Sub
+    ''' <summary>The trade ticker strip shows in place of the status strip, as the user's ticker setting does.</summary>
     Private Sub mntShowTradeTicker_Click()
-        tabMessages.SelectedTab = tbpTradeTicker
+        TradeTickerSettings.ShowTradeTicker = True
+        sbarTradeTicker.Visible = TradeTickerSettings.ShowTradeTicker
+        sbarStatus.Visible = Not TradeTickerSettings.ShowTradeTicker
     End Sub
     Private Sub MnuAuctionMbp_Click()
         mntAuctionMarketByPrice_Click()

@@ -134,7 +134,7 @@ Partial Public Class frmMDI
 
     ''' <summary>
     ''' The feed over HTTP: the broadcast servlet is asked, every refresh interval while the
-    ''' session lasts, for the lines queued for this user; the first request connects and carries
+    ''' session and this window last, for the lines queued for this user; the first request connects and carries
     ''' every subscription. Each line of a reply reaches the main window's broadcast handler.
     ''' </summary>
     Public Sub ConnectOverHTTP()
@@ -145,6 +145,7 @@ Partial Public Class frmMDI
             큕.Globals.gblnHttpConnected = True
             Do While Not blnIsLoggedOut AndAlso Not gblnMDIClosing
                 Thread.Sleep(Math.Max(큕.Globals.gintRefreshInterval, 100))
+                If IsDisposed Then Exit Do
                 SendCallBackMessageOverHTTP(New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf BroadcastOverHTTPReceived), String.Empty)
             Loop
         Catch ex As ThreadAbortException
@@ -156,12 +157,14 @@ Partial Public Class frmMDI
     End Sub
 
     ''' <summary>
-    ''' A reply of the broadcast servlet: a status record, then one feed line per record.
+    ''' A reply of the broadcast servlet: a status record, then one feed line per record; a trade
+    ''' of the user's goes on the trade ticker too.
     ''' </summary>
     Private Sub BroadcastOverHTTPReceived(ByVal pstrResponse As String)
         If String.IsNullOrEmpty(pstrResponse) Then Exit Sub
         Dim arrRecords() As String = pstrResponse.Split("~"c)
         For intRecord As Integer = 1 To arrRecords.Length - 1
+            If arrRecords(intRecord).StartsWith(Constants.MessageIdentifiers.MESSAGE_TRADE_STREAM & "|") AndAlso tickerController IsNot Nothing Then tickerController.SetMessageOnTicker(arrRecords(intRecord))
             If arrRecords(intRecord).Trim().Length > 0 Then BroadcastMessageReceived(Me, New SocketConnection.MessageArrivedEventArgs(arrRecords(intRecord)))
         Next
     End Sub

@@ -68,12 +68,13 @@ Namespace GUI
         End Function
 
         ''' <summary>
-        ''' Field ids of the trade messages that the trade ticker reads: each stands for its own name,
-        ''' so a message's first field carries it as it is.
+        ''' Field ids of the trade messages that the trade ticker reads: the ticker's stands for its
+        ''' own name; the acknowledgement's is read as a number, the transaction code of a trade
+        ''' confirmation (008's StockConstants.TRADE_CONFIRMATION).
         ''' </summary>
         Public Class FilterConstants
             Public Const TICKER_FID As String = "TICKER_FID"
-            Public Const ORDER_ACK_FIELD_ID As String = "ORDER_ACK_FIELD_ID"
+            Public Const ORDER_ACK_FIELD_ID As String = "2222"
             Public Const INT_ONE As Integer = 1
         End Class
     End Class

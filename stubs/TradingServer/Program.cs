@@ -97,6 +97,7 @@ namespace TradingServer
             AddMarketInfoServlets();
             AddReportAndAdminServlets();
             AddSpecialOrderServlets();
+            AddTickerNewsServlets();
             market.Changed += Publish;
         }
 
@@ -107,6 +108,7 @@ namespace TradingServer
         partial void AddMarketInfoServlets();
         partial void AddReportAndAdminServlets();
         partial void AddSpecialOrderServlets();
+        partial void AddTickerNewsServlets();
 
         public void Start(int port)
         {

@@ -158,13 +158,13 @@ Partial Public Class frmMDI
 
     ''' <summary>
     ''' A reply of the broadcast servlet: a status record, then one feed line per record; a trade
-    ''' of the user's goes on the trade ticker too.
+    ''' of the user's goes on the trade ticker too, on the window's thread.
     ''' </summary>
     Private Sub BroadcastOverHTTPReceived(ByVal pstrResponse As String)
         If String.IsNullOrEmpty(pstrResponse) Then Exit Sub
         Dim arrRecords() As String = pstrResponse.Split("~"c)
         For intRecord As Integer = 1 To arrRecords.Length - 1
-            If arrRecords(intRecord).StartsWith(Constants.MessageIdentifiers.MESSAGE_TRADE_STREAM & "|") AndAlso tickerController IsNot Nothing Then tickerController.SetMessageOnTicker(arrRecords(intRecord))
+            If arrRecords(intRecord).StartsWith(Constants.MessageIdentifiers.MESSAGE_TRADE_STREAM & "|") AndAlso tickerController IsNot Nothing AndAlso IsHandleCreated Then BeginInvoke(New Action(Of String)(AddressOf tickerController.SetMessageOnTicker), arrRecords(intRecord))
             If arrRecords(intRecord).Trim().Length > 0 Then BroadcastMessageReceived(Me, New SocketConnection.MessageArrivedEventArgs(arrRecords(intRecord)))
         Next
     End Sub

@@ -99,6 +99,7 @@ namespace TradingServer
             AddSpecialOrderServlets();
             AddOptionToolServlets();
             AddSearchServlets();
+            AddTickerNewsServlets();
             market.Changed += Publish;
         }
 
@@ -111,6 +112,7 @@ namespace TradingServer
         partial void AddSpecialOrderServlets();
         partial void AddOptionToolServlets();
         partial void AddSearchServlets();
+        partial void AddTickerNewsServlets();
 
         public void Start(int port)
         {

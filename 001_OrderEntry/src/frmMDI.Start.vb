@@ -164,8 +164,10 @@ Partial Public Class frmMDI
         If String.IsNullOrEmpty(pstrResponse) Then Exit Sub
         Dim arrRecords() As String = pstrResponse.Split("~"c)
         For intRecord As Integer = 1 To arrRecords.Length - 1
-            If arrRecords(intRecord).StartsWith(Constants.MessageIdentifiers.MESSAGE_TRADE_STREAM & "|") AndAlso tickerController IsNot Nothing AndAlso IsHandleCreated Then BeginInvoke(New Action(Of String)(AddressOf tickerController.SetMessageOnTicker), arrRecords(intRecord))
-            If arrRecords(intRecord).Trim().Length > 0 Then BroadcastMessageReceived(Me, New SocketConnection.MessageArrivedEventArgs(arrRecords(intRecord)))
+            If arrRecords(intRecord).Trim().Length = 0 Then Continue For
+            Dim objMessage As New SocketConnection.MessageArrivedEventArgs(arrRecords(intRecord))
+            If objMessage.MessageCode = Constants.MessageIdentifiers.MESSAGE_TRADE_STREAM AndAlso tickerController IsNot Nothing AndAlso IsHandleCreated Then BeginInvoke(New Action(Of String)(AddressOf tickerController.SetMessageOnTicker), objMessage.MessageCode & arrRecords(intRecord).Substring(arrRecords(intRecord).IndexOf("|"c)))
+            BroadcastMessageReceived(Me, objMessage)
         Next
     End Sub
 

@@ -70,12 +70,14 @@ Public Class mwTests
                             Case 2
                                 lstrAfter = lobjWatch.ctlMarketWatch.GetCellData(0, 1)
                                 If lstrAfter <> "10525" AndAlso lobjClock.Elapsed.TotalSeconds < 30 Then Return False
-                                ' The watch closes as the user closes it, its question answered like
-                                ' every other window that opens.
+                                ' The watch closes as the user closes it, its question answered with
+                                ' its first button.
                                 main.BeginInvoke(New MethodInvoker(AddressOf lobjWatch.Close))
                                 lintStep = 3
                             Case 3
-                                Return lobjWatch.IsDisposed OrElse lobjClock.Elapsed.TotalSeconds > 40
+                                Dim lobjQuestion As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.Modal)
+                                If lobjQuestion IsNot Nothing Then ProgramRun.Buttons(lobjQuestion).First().PerformClick()
+                                Return lobjWatch.IsDisposed OrElse Not lobjWatch.Visible OrElse lobjClock.Elapsed.TotalSeconds > 40
                         End Select
                     Catch ex As Exception
                         lobjError = ex

@@ -614,8 +614,8 @@ Partial Public Class frmMDI
 
         'To update the indices if they are being received from the data provider
         If gobjMWIndicesAlerts IsNot Nothing Then
-            If gobjMWIndicesAlerts.IS_AlertAddedForScrip(pobjMessageArrivedEventArgs.MessageString) Then
-                gobjMWIndicesAlerts.AddBroadcast(pobjMessageArrivedEventArgs.MessageString)
+            If gobjMWIndicesAlerts.IS_AlertAddedForScrip(FeedRecord(pobjMessageArrivedEventArgs)) Then
+                gobjMWIndicesAlerts.AddBroadcast(FeedRecord(pobjMessageArrivedEventArgs))
             End If
         End If
 

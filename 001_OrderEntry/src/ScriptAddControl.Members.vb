@@ -4,7 +4,7 @@
 Partial Class ScriptAddControl
 
     Friend Function CmbContractType() As Object
-        Return Nothing
+        Return cboContractType
     End Function
 
     Friend EquityControl As Object
@@ -60,27 +60,27 @@ Partial Class ScriptAddControl
     End Class
 
     Friend Function pComboBoxE() As Object
-        Return Nothing
+        Return cboExchange
     End Function
 
     Friend Function pComboBoxM() As Object
-        Return Nothing
+        Return cboMarket
     End Function
 
     Friend Function pComboBoxS() As Object
-        Return Nothing
+        Return ctlContractSelector
     End Function
 
     Friend Function pComboBoxSLB() As Object
-        Return Nothing
+        Return ctlSlbContractSelector
     End Function
 
     Friend Function pEquityCombo() As Object
-        Return Nothing
+        Return ctlEQContractSelector
     End Function
 
     Friend Function pRepoControl() As Object
-        Return Nothing
+        Return ctlRepoContractSelector
     End Function
 
     Friend RepoControl As Object

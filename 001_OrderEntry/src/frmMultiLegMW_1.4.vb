@@ -593,7 +593,7 @@ Partial Public Class frmMultiLegMW_1
                     Dim larrMarkets As ArrayList = Me.mMarketWatchHelper.Markets
                     Dim larrLegNames As ArrayList = Me.mMarketWatchHelper.LegNames
 
-                    ShowHide(llngColumnCount, larrExchanges, larrMarkets, larrLegNames, Me.mlngMarketWatchID, Me, General.MKT_EQUITY)
+                    ShowScripAddControl(llngColumnCount, larrExchanges, larrMarkets, larrLegNames, Me.mlngMarketWatchID, Me, General.MKT_EQUITY)
                 End If
                 e.Handled = True
             End If

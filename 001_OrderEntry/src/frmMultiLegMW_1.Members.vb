@@ -782,9 +782,6 @@ Partial Class frmMultiLegMW_1
 
     Friend Const SHOW_HEADER_TEXT As String = "SHOW_HEADER_TEXT"
 
-    Friend Sub ShowHide(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing, Optional ByVal p4 As Object = Nothing, Optional ByVal p5 As Object = Nothing, Optional ByVal p6 As Object = Nothing, Optional ByVal p7 As Object = Nothing)
-    End Sub
-
     Friend Sub ShowQuoteDetails(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
     End Sub
 

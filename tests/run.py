@@ -4,7 +4,8 @@ console runner's JSON reporter and counts the results from its event lines. Mono
 unloads a test AppDomain that started timer threads, after all tests have reported: once every test
 collection has finished and the runner stays quiet, it is stopped. A test that starts and never
 reports (a crash) counts as failed. Mono's native graphics library can abort the runner now and then
-(a native crash report in its output, no exit): the runner is then stopped and the assembly run once more. Prints "N passed, N failed"; exits 1 on any failure."""
+(a native crash report in its output, no exit): the runner is then stopped and the assembly run again
+(three runs at most). Prints "N passed, N failed"; exits 1 on any failure."""
 import glob, json, os, subprocess, sys, time
 
 RUNNER = glob.glob(os.path.expanduser('~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe'))[0]
@@ -15,7 +16,7 @@ for dll in sorted(glob.glob('tests/*.Tests/bin/Debug/net48/*.Tests.dll')):
     if only and not any(o in dll for o in only):
         continue
     print('== ' + name, flush=True)
-    for attempt in (1, 2):
+    for attempt in (1, 2, 3):
         out = open('/tmp/xunit-%s-%d.json' % (name, os.getpid()), 'w+')
         p = subprocess.Popen(['mono', RUNNER, dll, '-noshadow', '-nologo', '-parallel', 'none', '-json'],
                              stdout=out, stderr=subprocess.STDOUT)

@@ -13,7 +13,7 @@ Public NotInheritable Class ProgramRun
     ''' <summary>
     ''' The stand-in trading server (stubs/TradingServer) on a free port with the user DEMO, and the
     ''' program's start files (its connection settings and ports, pointed at that port, and its
-    ''' databases, the news reader) in the start-up folder where the program reads them. What is put there is removed
+    ''' databases) in the start-up folder where the program reads them. What is put there is removed
     ''' afterwards, with the user's folder that the login makes.
     ''' </summary>
     Public NotInheritable Class StandInSetup
@@ -41,7 +41,7 @@ Public NotInheritable Class ProgramRun
                     Threading.Thread.Sleep(100)
                 End Try
             Next
-            For Each lstrFile As String In {"settings.txt", "ports.txt", "DATABASE_MASTERS.db", "DATABASE_SCREENS.db", "DATABASE_USER_SCREEN_FIELDS.db", "DATABASE_USER_ALERTS.db", "NewsPlus.exe", "NewsPlus.exe.config", "RSS.db", Path.Combine("1", "KeyMapping.db"), Path.Combine("2", "KeyMapping.db")}
+            For Each lstrFile As String In {"settings.txt", "ports.txt", "DATABASE_MASTERS.db", "DATABASE_SCREENS.db", "DATABASE_USER_SCREEN_FIELDS.db", "DATABASE_USER_ALERTS.db", Path.Combine("1", "KeyMapping.db"), Path.Combine("2", "KeyMapping.db")}
                 Dim lstrTarget As String = Path.Combine(Application.StartupPath, lstrFile)
                 If File.Exists(lstrTarget) AndAlso Path.GetFullPath(lstrTarget) = Path.GetFullPath(Path.Combine(lstrHere, lstrFile)) Then Continue For
                 If Not Directory.Exists(Path.GetDirectoryName(lstrTarget)) Then mobjAdded.Add(Path.GetDirectoryName(lstrTarget))

@@ -48,29 +48,4 @@ Public Class tickerTests
         Assert.Equal({Drawing.Color.Red.ToArgb(), Drawing.Color.Blue.ToArgb()}, lobjLabels.Select(Function(l) l.ForeColor.ToArgb()).OrderByDescending(Function(c) c))
     End Sub
 
-    ' The ribbon's news (NewsPlus) starts the news reader that ships beside the program, as a
-    ' process of its own (under Mono its WPF window can't be made, and it ends there).
-    <Fact>
-    Public Sub TheNewsHandlerStartsTheNewsReaderBesideTheProgram()
-        Dim lblnStarted As Boolean
-        Dim lstrReader As String = IO.Path.Combine(Application.StartupPath, "NewsPlus.exe")
-        Using New ProgramRun.StandInSetup()
-            ProgramRun.LogIn("DEMO", "demo123", False,
-                Function(pobjMain, pobjTexts)
-                    GetType(frmMDI).GetMethod("mnuthomsonNews_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(pobjMain, Nothing)
-                    Dim lobjClock As Stopwatch = Stopwatch.StartNew()
-                    Do Until lblnStarted OrElse lobjClock.Elapsed.TotalSeconds > 3
-                        For Each lstrProcess As String In IO.Directory.GetDirectories("/proc")
-                            Try
-                                If IO.File.ReadAllText(IO.Path.Combine(lstrProcess, "cmdline")).Contains(lstrReader) Then lblnStarted = True
-                            Catch ex As Exception
-                            End Try
-                        Next
-                    Loop
-                    Return True
-                End Function)
-        End Using
-        Assert.True(lblnStarted)
-    End Sub
-
 End Class

@@ -30,8 +30,18 @@ Partial Class frmFloatingOrder
 
     Friend WithEvents objSnapQuoteWindow As New GUI.cmpTextbox
 
-    Friend objUserConfiguration As Object
+    ''' <summary>The login's user configuration: the signed-in user's details.</summary>
+    Friend ReadOnly Property objUserConfiguration As Utilities.UtilitiesHelper.UtilityLoginDetails
+        Get
+            Return gobjUtilityLoginDetails
+        End Get
+    End Property
 
-    Friend objUserWindowSettings As Object
+    ''' <summary>The user's screen-fields database, where the window's place is kept.</summary>
+    Friend ReadOnly Property objUserWindowSettings As Finisar.SQLite.SQLiteConnection
+        Get
+            Return gobjSQLLiteUserScreenFieldsCon
+        End Get
+    End Property
 
 End Class

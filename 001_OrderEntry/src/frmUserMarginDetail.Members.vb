@@ -3,32 +3,32 @@
 ''' </summary>
 Partial Public Class frmUserMarginDetail
 
-    Friend Shared blnAutoFitColWidth As Object
-
-    Friend Shared blnAutoFitHdrWidth As Object
-
-    Friend Shared blnFitColWidth As Object
+    ''' <summary>The lists' fit settings, read from the user's settings with each reply unless blnFitColWidth holds them.</summary>
+    Private blnAutoFitColWidth, blnAutoFitHdrWidth, blnFitColWidth As Boolean
 
     Friend Const COLVIEWDETAILS As String = "COLVIEWDETAILS"
 
-    Friend Shared delimiterColumns As Object
+    ''' <summary>The delimiters of the server's reply: RecordSplitter's.</summary>
+    Private Const delimiterRecords As String = RecordSplitter.RecordDelimiter, delimiterColumns As String = RecordSplitter.FieldDelimiter
 
-    Friend Shared delimiterRecords As Object
-
-    Friend Shared HttpBean As Object
-
-    Friend Shared intHeaderForeColorBlue As Object
-
-    Friend Shared intHeaderForeColorGreen As Object
-
-    Friend Shared intHeaderForeColorRed As Object
+    ''' <summary>The text colour of the lists' headings: the designer's ControlText.</summary>
+    Private Shared ReadOnly intHeaderForeColorRed As Integer = SystemColors.ControlText.R, intHeaderForeColorGreen As Integer = SystemColors.ControlText.G, intHeaderForeColorBlue As Integer = SystemColors.ControlText.B
 
     Friend Const PATH_IMAGE_BACKGROUND As String = "PATH_IMAGE_BACKGROUND"
 
-    Friend Shared Sub RowHighLight(ByVal ParamArray args() As Object)
+    ''' <summary>Highlights the first summary row when none is chosen, so that the detail list shows its margins.</summary>
+    Private Sub RowHighLight()
+        If lvwDepositDetails.Items.Count > 0 AndAlso lvwDepositDetails.SelectedItems.Count = 0 Then lvwDepositDetails.Items(0).Selected = True
     End Sub
 
-    Friend Shared Sub SetFormScreenWithFormCollection(ByVal ParamArray args() As Object)
+    ''' <summary>
+    ''' Joins the window to the pop-up window collection under its name, counted (its closing takes it
+    ''' out again). Its filter panel would dock through the dock manager, which the build lacks.
+    ''' </summary>
+    Private Shared Sub SetFormScreenWithFormCollection(ByVal pobjForm As Form, ByVal pobjFilter As Control, ByVal pstrScreenId As String, ByVal pintDock As Integer, ByVal pobjDetails As Control, ByVal pobjDockManager As Object)
+        If HttpBean.FormCollection.ContainsKey(pobjForm.Name) Then Return
+        HttpBean.FormCollection.Add(pobjForm.Name, pobjForm)
+        HttpBean.CurFindCriteria += 1
     End Sub
 
 End Class

@@ -100,6 +100,7 @@ namespace TradingServer
             AddOptionToolServlets();
             AddSearchServlets();
             AddTickerNewsServlets();
+            AddMarginServlets();
             market.Changed += Publish;
         }
 
@@ -113,6 +114,7 @@ namespace TradingServer
         partial void AddOptionToolServlets();
         partial void AddSearchServlets();
         partial void AddTickerNewsServlets();
+        partial void AddMarginServlets();
 
         public void Start(int port)
         {

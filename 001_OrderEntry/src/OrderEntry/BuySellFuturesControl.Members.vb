@@ -284,7 +284,10 @@ Partial Class BuySellFuturesControl
         Public Shared EMS As Object
     End Class
 
-    Friend CONSPLUS As Object
+    ''' <summary>The texts the row compares with and clears to: the two sides and the empty text.</summary>
+    Friend NotInheritable Class CONSPLUS
+        Public Const BUY As String = Constants.General.BUY, SELL As String = Constants.General.SELL, NULL As String = Constants.General.BLANK
+    End Class
 
     Friend Const constZeroDecimalDigits As String = "constZeroDecimalDigits"
 

@@ -1,0 +1,131 @@
+Imports System.Windows.Forms
+Imports Xunit
+
+''' <summary>
+''' The margins (F10) and auto order slicing jobs of the main window against the stand-in trading
+''' server: orders are sent as the order entry sends them, the window is opened by the key map or
+''' the handler that the ribbon calls, and what it lists or sends is read.
+''' </summary>
+Public Class marginsTests
+
+    ''' <summary>
+    ''' Plays the user one step a tick (a step returns False to be called again, for a minute at
+    ''' most); a message box that opens meanwhile is read and closed with its first button first.
+    ''' </summary>
+    Private NotInheritable Class User
+        Public ReadOnly Messages As New List(Of String)
+        Private ReadOnly mobjSteps As New List(Of KeyValuePair(Of String, Func(Of frmMDI, Boolean)))
+        Private mintStep As Integer
+        Private mobjClock As Diagnostics.Stopwatch = Diagnostics.Stopwatch.StartNew()
+        ''' <summary>The step given up on, Nothing when all were done.</summary>
+        Public Missed As String
+
+        Public Sub Add(ByVal pstrWaitsFor As String, ByVal pobjStep As Func(Of frmMDI, Boolean))
+            mobjSteps.Add(New KeyValuePair(Of String, Func(Of frmMDI, Boolean))(pstrWaitsFor, pobjStep))
+        End Sub
+
+        Public Function Tick(ByVal pobjMain As frmMDI, ByVal pobjTexts As List(Of String)) As Boolean
+            Dim lobjBox As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.GetType().FullName = "CommonDialog.CustomDialogWindow")
+            If lobjBox IsNot Nothing Then
+                Messages.Add(String.Join(" ", ProgramRun.Texts(lobjBox)))
+                ProgramRun.Buttons(lobjBox).First().PerformClick()
+                Return False
+            End If
+            If mobjSteps(mintStep).Value(pobjMain) Then
+                mintStep += 1 : mobjClock.Restart()
+            ElseIf mobjClock.Elapsed.TotalSeconds > 60 Then
+                Missed = mobjSteps(mintStep).Key : Return True
+            End If
+            Return mintStep >= mobjSteps.Count
+        End Function
+
+        Public Sub Run()
+            Using New ProgramRun.StandInSetup()
+                ProgramRun.LogIn("DEMO", "demo123", False, AddressOf Tick)
+            End Using
+            Assert.True(Missed Is Nothing, "Waited a minute for: " & Missed & "; messages: " & String.Join(" / ", Messages))
+        End Sub
+    End Class
+
+    ''' <summary>A cash order sent through the order entry's own class; its number as the server gave it.</summary>
+    Private Shared Function Place(ByVal pstrExchange As String, ByVal pintToken As Integer, ByVal pstrSymbol As String, ByVal pstrQuantity As String, ByVal pstrPrice As String) As String
+        Dim lobjOrder As New OrderEntry.CashOrderEntry() With {.Exchange = pstrExchange, .Token = pintToken, .Symbol = pstrSymbol,
+            .BuySellIndicator = Constants.General.BUY, .Volume = pstrQuantity, .Price = pstrPrice, .BackOfficeId = "DEMO"}
+        Dim lstrMessage As String = "", lintError As Integer
+        Assert.True(lobjOrder.SaveOrder(Nothing, lstrMessage, lintError, True, True, False), lstrMessage)
+        Return lobjOrder.OrderNumber
+    End Function
+
+    ''' <summary>The rows of a list, each as its cells by column name.</summary>
+    Private Shared Function Rows(ByVal pobjList As ListView) As List(Of Dictionary(Of String, String))
+        Return pobjList.Items.Cast(Of ListViewItem)().Select(Function(i) pobjList.Columns.Cast(Of ColumnHeader)().Where(Function(c) c.Index < i.SubItems.Count).ToDictionary(Function(c) c.Text, Function(c) i.SubItems(c.Index).Text)).ToList()
+    End Function
+
+    Private Shared Function MarginWindow() As frmUserMarginDetail
+        Return Application.OpenForms.OfType(Of frmUserMarginDetail)().FirstOrDefault(Function(f) f.Visible)
+    End Function
+
+    ''' <summary>F10 in the main window (its key map), then the account typed and Refresh pressed in the margin window.</summary>
+    Private Shared Sub AskMargins(ByVal pobjUser As User, ByVal pstrAccount As String)
+        pobjUser.Add("F10", Function(m)
+                                m.frmMDI_KeyDown(m, New KeyEventArgs(Keys.F10))
+                                Return True
+                            End Function)
+        pobjUser.Add("the margin window", Function(m)
+                                              If MarginWindow() Is Nothing Then Return False
+                                              MarginWindow().ctlBackOffice.SetTxtBackOfficeId = pstrAccount
+                                              MarginWindow().btnRefresh.PerformClick()
+                                              Return True
+                                          End Function)
+    End Sub
+
+    ' F10 after an order: the margin window lists the user's margin on the exchange (the order's
+    ' pending quantity at its price) and, below, the scrip's.
+    <Fact>
+    Public Sub F10ListsTheMarginThatAnOrderTakes()
+        Dim lobjUser As New User()
+        Dim lobjSummary, lobjDetails As List(Of Dictionary(Of String, String))
+        lobjUser.Add("the order", Function(m) Place(Constants.General.EX_NSE, 2885, "RELIANCE", "10", "100") IsNot Nothing)
+        AskMargins(lobjUser, "DEMO")
+        lobjUser.Add("the margins listed", Function(m)
+                                               lobjSummary = Rows(MarginWindow().lvwDepositDetails)
+                                               lobjDetails = Rows(MarginWindow().lvwMarginDetails)
+                                               Return lobjDetails.Count > 0
+                                           End Function)
+        lobjUser.Run()
+        Assert.Empty(lobjUser.Messages)
+        Assert.Equal({"NSE", "1000.00", "1000.00"}, {lobjSummary.Single()("EXCH"), lobjSummary.Single()("ORDER MARGIN"), lobjSummary.Single()("USED MARGIN")})
+        Assert.Equal({"RELIANCE", "10", "1000.00"}, {lobjDetails.Single()("SYMBOL"), lobjDetails.Single()("PENDING QTY"), lobjDetails.Single()("USED MARGIN")})
+    End Sub
+
+    ' The summary row chosen picks its exchange's scrips in the detail list: the first is chosen
+    ' when the margins come, the other when the user clicks it.
+    <Fact>
+    Public Sub TheSummaryRowChosenShowsItsExchangesScrips()
+        Dim lobjUser As New User()
+        Dim lobjFirst, lobjSecond As List(Of Dictionary(Of String, String))
+        lobjUser.Add("the orders", Function(m) Place(Constants.General.EX_NSE, 2885, "RELIANCE", "10", "100") IsNot Nothing AndAlso Place(Constants.General.EX_ZALVITRO, 500325, "RELIND", "5", "20") IsNot Nothing)
+        AskMargins(lobjUser, "DEMO")
+        lobjUser.Add("two summary rows", Function(m)
+                                             If MarginWindow().lvwDepositDetails.Items.Count < 2 OrElse MarginWindow().lvwMarginDetails.Items.Count = 0 Then Return False
+                                             lobjFirst = Rows(MarginWindow().lvwMarginDetails)
+                                             MarginWindow().lvwDepositDetails.Items(1).Selected = True
+                                             lobjSecond = Rows(MarginWindow().lvwMarginDetails)
+                                             Return True
+                                         End Function)
+        lobjUser.Run()
+        Assert.Equal({"NSE"}, lobjFirst.Select(Function(r) r("EXCH")).ToArray())
+        Assert.Equal({Constants.General.EX_ZALVITRO}, lobjSecond.Select(Function(r) r("EXCH")).ToArray())
+    End Sub
+
+    ' The margins of an account that the server does not know come back refused, with its reason.
+    <Fact>
+    Public Sub TheMarginsOfAnUnknownAccountAreRefused()
+        Dim lobjUser As New User()
+        AskMargins(lobjUser, "NOBODY")
+        lobjUser.Add("the refusal", Function(m) lobjUser.Messages.Count > 0)
+        lobjUser.Run()
+        Assert.Contains("No account NOBODY", lobjUser.Messages(0))
+    End Sub
+
+End Class

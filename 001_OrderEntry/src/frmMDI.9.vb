@@ -128,6 +128,7 @@ Partial Public Class frmMDI
         AddHandler ucMenu.ZALVITROCharts_Clicked, AddressOf mnuChartofBSECO_Click
         AddHandler ucMenu.ManualQuoteEntry_Clicked, AddressOf ManualQuoteEntryToolStripMenuItem_Click
         AddHandler ucMenu.AutoQuoteEntry_Clicked, AddressOf AutoQuoteEntryToolStripMenuItem_Click
+        AddHandler ucMenu.AutoOrderSlicing_Clicked, AddressOf mntATSAutoOrderSlicing_Click
         AddHandler ucMenu.ArbitragePortfolio_Clicked, AddressOf mntArbitragePortfolio_Click
         AddHandler ucMenu.Portfolio_Clicked, AddressOf mntPortfolio_Click
         AddHandler ucMenu.PortfolioMapping_Clicked, AddressOf mntPorfolioMapping_Click

@@ -191,6 +191,9 @@ Partial Public Class frmMDI
     Private Sub AutoQuoteEntryToolStripMenuItem_Click()
         mntQuoteStrategies_Click()
     End Sub
+    Private Sub mntATSAutoOrderSlicing_Click()
+        OpenMenuWindow(Of frmOrderSlicing)()
+    End Sub
     Private Sub mntArbitragePortfolio_Click()
         mntPortfolio_Click()
     End Sub

@@ -151,14 +151,14 @@ Partial Public Class frmOrderSlicing
         If CInt(pintMarketId) = Constants.General.MKT_EQUITY_VALUE Then
             objOrderInfo = New OrderEntry.CashOrderInfo
             CType(objOrderInfo, OrderEntry.CashOrderInfo).Delivery = False
-            CType(objOrderInfo, OrderEntry.CashOrderInfo).SecurityInfo = objContractInfo
+            CType(objOrderInfo, OrderEntry.CashOrderInfo).SecurityInfo = m_iScript
             CType(objOrderInfo, OrderEntry.CashOrderInfo).BuySellIndicator = strBuySellIndicator
             CType(objOrderInfo, OrderEntry.CashOrderInfo).Symbol = CType(objOrderInfo, OrderEntry.CashOrderInfo).SecurityInfo.Symbol
             CType(objOrderInfo, OrderEntry.CashOrderInfo).Series = CType(objOrderInfo, OrderEntry.CashOrderInfo).SecurityInfo.Series
             CType(objOrderInfo, OrderEntry.CashOrderInfo).Token = CType(objOrderInfo, OrderEntry.CashOrderInfo).SecurityInfo.Id
         Else
             objOrderInfo = New OrderEntry.DerivativesOrderInfo
-            CType(objOrderInfo, OrderEntry.DerivativesOrderInfo).ContractInfo = objContractInfo
+            CType(objOrderInfo, OrderEntry.DerivativesOrderInfo).ContractInfo = m_iScript
             CType(objOrderInfo, OrderEntry.DerivativesOrderInfo).BuySellIndicator = strBuySellIndicator
             CType(objOrderInfo, OrderEntry.DerivativesOrderInfo).Symbol = CType(objOrderInfo, OrderEntry.DerivativesOrderInfo).ContractInfo.Symbol
             CType(objOrderInfo, OrderEntry.DerivativesOrderInfo).InstrumentName = CType(objOrderInfo, OrderEntry.DerivativesOrderInfo).ContractInfo.InstrumentName
@@ -172,9 +172,9 @@ Partial Public Class frmOrderSlicing
         objOrderInfo.BackOfficeId = pstrBackOfficeId
         objOrderInfo.Exchange = CStr(pintExchangeId)
         objOrderInfo.Market = CStr(pintMarketId)
-        ' Token is set again from objContractInfo, so it always matches the contract whatever the
+        ' Token is set again from m_iScript, so it always matches the contract whatever the
         ' branch set.
-        objOrderInfo.Token = objContractInfo.Id
+        objOrderInfo.Token = m_iScript.Id
 
         objOrderInfo.OrderType = strOrderType
         objOrderInfo.TriggerPrice = decTriggerPrice

@@ -3,9 +3,164 @@
 ''' </summary>
 Partial Class frmOrderSlicing
 
+    ''' <summary>
+    ''' Lays the window out as its designer says, adds the boxes of the slicing that no designer
+    ''' places, in the groups their code names (order detail, price, type of quantity, time interval,
+    ''' trade calendar), and joins the handlers that its code has for them.
+    ''' </summary>
+    Public Sub New()
+        InitializeComponent()
+        txtQuantity = New GUI.cmpTextbox() : cboOrderType = New GUI.cmpCombobox() : txtTriggerPrice = New GUI.cmpTextbox()
+        cboOrderType.Items.AddRange({Constants.General.ORDER_TYPE_LIMIT, Constants.General.ORDER_TYPE_SL})
+        cmbStatus.Items.Add(Constants.General.EOSESS)
+        cmbPriceType.Items.AddRange({Constants.General.DEPTHVIEW_BUY_SELL, Constants.General.BLANK_BUY_SELL, Constants.General.BUY_PRICE, Constants.General.SELL_PRICE, Constants.General.MIDPOINT})
+        cmbSlicingType.Items.AddRange({CONTINUOUS_SLICCINGE_TYPE_NO_OF_MESSAGE, CONTINUOUS_SLICCINGE_TYPE_TIME_DURATION, CONTINUOUS_SLICCINGE_TYPE_NO_SLICE})
+        cmbDuration.Items.AddRange({CommonFunctions.CONSTANT_SECONDS, CommonFunctions.CONSTANT_MINUTES, CommonFunctions.CONSTANT_HOURS})
+        For Each lobjPicker As DateTimePicker In {dtpStartTimeTimeDate, dtpEndTimeTimeDate}
+            lobjPicker.Format = DateTimePickerFormat.Time
+        Next
+        pnlStartTime.Controls.Add(dtpStartTimeTimeDate) : pnlEndTime.Controls.Add(dtpEndTimeTimeDate)
+        gbTradeCalendarPanel.Controls.Add(panelTradeCalendarLegend)
+        Dim lobjSlicing As New FlowLayoutPanel() With {.Dock = DockStyle.Top, .AutoSize = True}
+        lobjSlicing.Controls.AddRange({
+            Group(gbOrderDetail, "Order", "Exchange", cmbExchange, "Symbol", cmbSymbol, "Buy/Sell", txtBuySel, "Quantity", txtQuantity, "Order type", cboOrderType, "Trigger price", txtTriggerPrice, "Retention", cmbStatus),
+            Group(gbSpecifyPrice, "Price", "Price type", cmbPriceType, "Minimum price", txtMinimumPrice),
+            Group(gbTypeOfQuantity, "Quantity", "Slicing", cmbSlicingType, "Messages", txtMessagesQty, "Minimum fill", txtMinimumFil),
+            Group(gbTimeInterval, "Time interval", "Every", cmbDuration, "Hours", numHours, "Minutes", numMinutes, "Seconds", numSeconds, "Delay", txtDelay, "Start", pnlStartTime, "End", pnlEndTime),
+            gbTradeCalendarPanel, btnSendSlicing, btnPauseSlicing, btnClear, lvwGridViewData})
+        btnSendSlicing.Text = "Slice" : btnPauseSlicing.Text = "Stop" : btnClear.Text = "Clear"
+        lvwGridViewData.View = View.List : lvwGridViewData.Size = New Size(600, 60)
+        Controls.Add(lobjSlicing)
+        Controls.SetChildIndex(lobjSlicing, 0)
+        AddHandler Load, AddressOf OnCtrlLoad
+        AddHandler cmbExchange.SelectedIndexChanged, AddressOf OnCmbExchangeChanged
+        AddHandler cmbMarket.SelectedIndexChanged, AddressOf OnCmbMarktSelected
+        AddHandler cboOrderType.SelectedIndexChanged, AddressOf OnCmbOrderTypeSelected
+        AddHandler cmbDuration.SelectedIndexChanged, AddressOf OnCmbTimePeriodSelected
+        AddHandler btnSendSlicing.Click, AddressOf OnBtnSendSlicingClick
+        AddHandler btnPauseSlicing.Click, AddressOf OnBtnStopClick
+        AddHandler btnClear.Click, AddressOf OnBtnClearClick
+    End Sub
+
+    ''' <summary>A group of the slicing's boxes, each after its label.</summary>
+    Private Shared Function Group(ByVal pobjGroup As FlowLayoutPanel, ByVal pstrText As String, ByVal ParamArray pobjFields() As Object) As Control
+        pobjGroup.AutoSize = True
+        pobjGroup.Controls.Add(New Label() With {.Text = pstrText, .AutoSize = True, .Font = New Font(SystemFonts.DefaultFont, FontStyle.Bold)})
+        For lintIndex As Integer = 0 To pobjFields.Length - 2 Step 2
+            pobjGroup.Controls.Add(New Label() With {.Text = CStr(pobjFields(lintIndex)), .AutoSize = True})
+            pobjGroup.Controls.Add(CType(pobjFields(lintIndex + 1), Control))
+        Next
+        Return pobjGroup
+    End Function
+
+    ''' <summary>
+    ''' Slice: takes the order from the window (its side, scrip, quantity, price and account) and builds
+    ''' its entry, then slices it on a thread of its own by the slicing type chosen. With a number of
+    ''' messages, the quantity goes in that many equal orders, the interval apart, each priced by the
+    ''' price type (the price typed for DEPTHVIEW_BUY_SELL).
+    ''' </summary>
+    Private Sub OnBtnSendSlicingClick(ByVal sender As Object, ByVal e As EventArgs)
+        strBuySellIndicator = txtBuySel.Text.Trim.ToUpper
+        Try
+            FillControlsAccordingToExchangeAndMarket(True)
+        Catch ex As Exception
+            CommonDialog.MyMessage.Show(ex.Message, Constants.General.APPLICATION_TITLE, Text, CommonDialog.CustomDialogIcons.Error_Renamed)
+            Exit Sub
+        End Try
+        If m_arrOrderDetails Is Nothing Then
+            CommonDialog.MyMessage.Show(Constants.General.ERROR_NO_SCRIP_SELECTED, Constants.General.APPLICATION_TITLE, Text, CommonDialog.CustomDialogIcons.Error_Renamed)
+            Exit Sub
+        End If
+        ' The slicing reads the order under the names of its own files.
+        mArlOrdInfo = m_arrOrderDetails
+        plngTotalQuantity = m_lngMinimumQuality : lTotalQuantity = m_lngMinimumQuality
+        plngRQTY = CLng(Val(txtMessagesQty.Text))
+        pintMinimumTimeToUpdate = m_lngFrequency
+        pdtmStartTime = m_dtmStartDateAndTime : pdtmEndTime = m_dtmEndDateAndTime
+        strPriceType = cmbPriceType.Text : decLimitPrice = m_decLimitPrice
+        lngToken = m_lngScriptCode : intExchangeId = m_lngExchangeId : intMarketId = m_lngMarketID : intLotSize = m_lngBoardLot
+        btnSendSlicing.Enabled = False : btnClear.Enabled = False : btnPauseSlicing.Enabled = True
+        mstrSlicingType = cmbSlicingType.Text
+        m_threadOrderSlicing = New Threading.Thread(AddressOf Slicing) With {.IsBackground = True}
+        m_threadOrderSlicing.Start()
+    End Sub
+
+    ''' <summary>The slicing type chosen, which the slicing thread runs.</summary>
+    Private mstrSlicingType As String
+
+    ''' <summary>The slicing thread: the slicing type chosen, then the window's buttons as before (unless the window closed meanwhile).</summary>
+    Private Sub Slicing()
+        ProcessContinuousSlicing(mstrSlicingType, True)
+        Try
+            BeginInvoke(New MethodInvoker(Sub()
+                                              btnSendSlicing.Enabled = True : btnClear.Enabled = True : btnPauseSlicing.Enabled = False
+                                          End Sub))
+        Catch ex As InvalidOperationException
+        End Try
+    End Sub
+
     Friend Const ALL_ACCOUNTS As String = "ALL_ACCOUNTS"
 
-    Friend ApplicationStartup As Object
+    ''' <summary>What the window reads of the program: its exchange and market tables, the login, the masters, the order entries' business logic.</summary>
+    Private NotInheritable Class ApplicationStartup
+        Public Shared ReadOnly Property objUtilityEMS As Utilities.UtilitiesHelper.UtilityEMS
+            Get
+                Return gobjUtilityEMS
+            End Get
+        End Property
+        Public Shared ReadOnly Property oLoginDetails As Utilities.UtilitiesHelper.UtilityLoginDetails
+            Get
+                Return gobjUtilityLoginDetails
+            End Get
+        End Property
+        ''' <summary>The masters' scrips and contracts, which also hold those of currency and commodities.</summary>
+        Public Shared ReadOnly Property CachedContractData As Utilities.UtilitiesHelper.UtilityScript
+            Get
+                Return gobjUtilityScript
+            End Get
+        End Property
+        Public Shared ReadOnly Property cscve_Currency_commodity_controller As Utilities.UtilitiesHelper.UtilityScript
+            Get
+                Return gobjUtilityScript
+            End Get
+        End Property
+        Public Shared ReadOnly Property IsCurrencyMarketExists As Boolean
+            Get
+                Return gobjUtilityEMS.GetValidMarkets(False).Contains(Constants.General.MKT_CURRENCY)
+            End Get
+        End Property
+        Public Shared ReadOnly Property IsCommodityMarketExists As Boolean
+            Get
+                Return gobjUtilityEMS.GetValidMarkets(False).Contains(Constants.General.MKT_COMMODITIES)
+            End Get
+        End Property
+        ''' <summary>The equity symbols of ZALVITRO and of NSE in the masters.</summary>
+        Public Shared ReadOnly Property ZALVITROScripOptions As String()
+            Get
+                Return gobjUtilityScript.GetScriptSymbols(CInt(Constants.General.EX_ZALVITRO_VALUE), CInt(Constants.General.MKT_EQUITY_VALUE))
+            End Get
+        End Property
+        Public Shared ReadOnly Property NSESymbolOptions As String()
+            Get
+                Return gobjUtilityScript.GetScriptSymbols(CInt(Constants.General.EX_NSE_VALUE), CInt(Constants.General.MKT_EQUITY_VALUE))
+            End Get
+        End Property
+        Public Shared ReadOnly Property DetailStoryBal As Utilities.BusinessLogic
+            Get
+                Return gobjBusinessLogic
+            End Get
+        End Property
+        ''' <summary>True when the user's login enables the pro/client (ZALRORO) choice.</summary>
+        Public Shared ReadOnly Property IsZALROROVisible As Boolean
+            Get
+                Return 큕.Globals.gblnZALROROEnabled
+            End Get
+        End Property
+        ''' <summary>The order details the screens hold for a scrip (code, exchange and market).</summary>
+        Public Shared Function GetOrderDetailInfo(ByVal pstrKey As String) As ScreenDetailInfo
+            Return pbOrderDetailInfo(pstrKey)
+        End Function
+    End Class
 
     Friend WithEvents btnClear As New GUI.cmpButton
 
@@ -21,9 +176,19 @@ Partial Class frmOrderSlicing
 
     Friend WithEvents chkProClientCheck As New GUI.cmpCheckbox
 
-    Friend clcProduct As Object
+    ''' <summary>The contract chosen for a derivative order: the designer's contract selector.</summary>
+    Friend ReadOnly Property clcProduct As ContractSelector.ContractSelector
+        Get
+            Return ContractSelector
+        End Get
+    End Property
 
-    Friend clEntryContol As Object
+    ''' <summary>The account of the order: the designer's back office box.</summary>
+    Friend ReadOnly Property clEntryContol As LoginBackOfficeIdControl.BackOffice
+        Get
+            Return ueBroker
+        End Get
+    End Property
 
     Friend WithEvents cmbDuration As New GUI.cmpCombobox
 
@@ -65,8 +230,8 @@ Partial Class frmOrderSlicing
 
     Friend Event ControlLoaded(ByVal sender As Object, ByVal e As EventArgs)
 
-    ''' <summary>The data points of the scrips, by token, exchange and market.</summary>
-    Friend dicDataPoints As New Dictionary(Of String, dp)
+    ''' <summary>The data points of the scrips, by token, exchange and market; a scrip without one reads Nothing.</summary>
+    Friend dicDataPoints As New Hashtable
 
     ''' <summary>A scrip's quote as the slices price from it: last trade, best buy and sell.</summary>
     Friend Class dp
@@ -109,16 +274,28 @@ Partial Class frmOrderSlicing
         Return modMDI.GetDataFromServer(pstrServlet, pstrParameters, pstrValues, pblnSecure, pobjDelegate, pblnIsOrderBook, pstrOrderNumber)
     End Function
 
-    Friend Sub FillFundInformation(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
+    ''' <summary>Shows, when asked, what the screens hold of the scrip's order details in the window's status line.</summary>
+    Friend Sub FillFundInformation(ByVal pblnShow As Boolean, ByVal pobjInfo As ScreenDetailInfo)
+        If pblnShow AndAlso pobjInfo IsNot Nothing Then sbarTotal.Text = pobjInfo.Response
     End Sub
 
-    Friend Sub FillOnExchangeChange(Optional ByVal p1 As Object = Nothing)
+    ''' <summary>The exchange chosen: its name and id, which the order and the scrip's look-up take.</summary>
+    Friend Sub FillOnExchangeChange(ByVal pobjExchange As ComboBox)
+        m_strExchange = pobjExchange.Text
+        m_lngExchangeId = CInt(ExchangeMaster.GetExchangeId(pobjExchange.Text))
     End Sub
 
-    Friend Sub FillOnMarketSelect(Optional ByVal p1 As Object = Nothing)
+    ''' <summary>The market chosen: the boxes of its kind of order (OnCmbMarktSelected).</summary>
+    Friend Sub FillOnMarketSelect(ByVal pobjMarket As ComboBox)
+        OnCmbMarktSelected(pobjMarket, EventArgs.Empty)
     End Sub
 
-    Friend FOOrderSliceControl As Object
+    ''' <summary>The derivative contract of the order: the designer's contract selector.</summary>
+    Friend ReadOnly Property FOOrderSliceControl As ContractSelector.ContractSelector
+        Get
+            Return ContractSelector
+        End Get
+    End Property
 
     Friend Const FORCE_FULL_ORDER_CONTINUOUS_SLICING_THREAD_ENDED As String = "FORCE_FULL_ORDER_CONTINUOUS_SLICING_THREAD_ENDED"
 
@@ -136,18 +313,13 @@ Partial Class frmOrderSlicing
 
     Friend Const FreezeQtyAllowed As String = "FreezeQtyAllowed"
 
-    Friend gbOrderDetail As Object
+    ''' <summary>The groups of the slicing's boxes: the order, its price, the type of quantity, the time interval, the trade calendar.</summary>
+    Friend ReadOnly gbOrderDetail As New FlowLayoutPanel, gbSpecifyPrice As New FlowLayoutPanel, gbTypeOfQuantity As New FlowLayoutPanel, gbTimeInterval As New FlowLayoutPanel
+    Friend ReadOnly gbTradeCalendarPanel As New GUI.cmpPanel With {.Visible = False}
 
-    Friend gbSpecifyPrice As Object
-
-    Friend gbTimeInterval As Object
-
-    Friend gbTradeCalendarPanel As Object
-
-    Friend gbTypeOfQuantity As Object
-
-    Friend Function GetNextSliceQuantity() As Object
-        Return Nothing
+    ''' <summary>The quantity of the next slice, taken from what remains: GetTotalCountbasedonPercentage.</summary>
+    Friend Function GetNextSliceQuantity() As Long
+        Return GetTotalCountbasedonPercentage()
     End Function
 
     ''' <summary>
@@ -160,7 +332,12 @@ Partial Class frmOrderSlicing
 
     Friend WithEvents hostProduct As New GUI.cmpTextbox
 
-    Friend hsdTable As Object
+    ''' <summary>The slicing's message table: the designer's slice list.</summary>
+    Friend ReadOnly Property hsdTable As Object
+        Get
+            Return lstOrderSlice
+        End Get
+    End Property
 
     Friend WithEvents infProgress As New GUI.cmpTextbox
 
@@ -222,22 +399,26 @@ Partial Class frmOrderSlicing
 
     Friend MESSAGE_VALID As String = String.Empty
 
-    Friend numHours As Object
+    ''' <summary>The interval between slices: hours, minutes and seconds.</summary>
+    Friend ReadOnly numHours As New NumericUpDown With {.Maximum = 23, .Width = 40}, numMinutes As New NumericUpDown With {.Maximum = 59, .Width = 40}, numSeconds As New NumericUpDown With {.Maximum = 59, .Width = 40}
 
-    Friend numMinutes As Object
-
-    Friend numSeconds As Object
-
+    ''' <summary>A slice sent: the server's reply joins the list of the slices sent.</summary>
     Friend Sub OnCashOrderEntrySent(ByVal pstrMessage As String, ByVal pstrBuySellIndicator As String)
+        lvwGridViewData.Items.Add(pstrMessage)
     End Sub
 
     Friend Sub OnDerOrderEntrySent(ByVal pstrMessage As String, ByVal pstrBuySellIndicator As String)
+        lvwGridViewData.Items.Add(pstrMessage)
     End Sub
 
+    ''' <summary>Another scrip chosen: its details are read again.</summary>
     Friend Sub OnScriptCodeSelected(ByVal sender As Object, ByVal e As EventArgs)
+        RefreshScriptDetail()
     End Sub
 
-    Friend Sub OpenControl(Optional ByVal p1 As Object = Nothing)
+    ''' <summary>Opens (True) or closes the window's entry boxes: the EnableControls event, which EnableCashPanel takes.</summary>
+    Friend Sub OpenControl(ByVal pblnOpen As Boolean)
+        RaiseEvent EnableControls(pblnOpen)
     End Sub
 
     Friend Const OUT_RIGHT_SLICING_SUCCESS_MESSAGE As String = "OUT_RIGHT_SLICING_SUCCESS_MESSAGE"
@@ -245,14 +426,17 @@ Partial Class frmOrderSlicing
     Friend WithEvents panelTradeCalendarLegend As New GUI.cmpTextbox
 
     ''' <summary>The scrips whose order details the screen holds, by code, exchange and market.</summary>
-    Friend pbOrderDetailInfo As New Dictionary(Of String, ScreenDetailInfo)
+    Friend Shared pbOrderDetailInfo As New Dictionary(Of String, ScreenDetailInfo)
 
     ''' <summary>The order details of one scrip of the screen: the reply that filled them.</summary>
     Friend Class ScreenDetailInfo
         Public Property Response As String = String.Empty
     End Class
 
+    ''' <summary>Sends the slices as they stand, volume and price set for this round (SpreadOrders), on the window's thread.</summary>
     Friend Sub PlaceSliceOrders()
+        arlOrderInfo = mArlOrdInfo
+        Invoke(New MethodInvoker(AddressOf SpreadOrders))
     End Sub
 
     Friend WithEvents pnlEndTime As New GUI.cmpPanel
@@ -310,7 +494,12 @@ Partial Class frmOrderSlicing
         End Get
     End Property
 
-    Friend WithEvents ucOrderZalroroControl As New LoginBackOfficeIdControl.BackOffice
+    ''' <summary>The account of the order: the designer's back office box.</summary>
+    Friend ReadOnly Property ucOrderZalroroControl As LoginBackOfficeIdControl.BackOffice
+        Get
+            Return ueBroker
+        End Get
+    End Property
 
     Friend NotInheritable Class UserBackOfficeInfo
         Public Const UserBackOfficeId As String = "UserBackOfficeId"

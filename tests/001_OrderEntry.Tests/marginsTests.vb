@@ -128,4 +128,86 @@ Public Class marginsTests
         Assert.Contains("No account NOBODY", lobjUser.Messages(0))
     End Sub
 
+    ''' <summary>NSE equity securities (token and symbol, series EQ) in the masters beside the program.</summary>
+    Private Shared Sub AddSecuritiesToMasters(ParamArray ByVal parrScrips() As String)
+        Dim lobjConnection As Finisar.SQLite.SQLiteConnection = Nothing
+        Utilities.LocalDbUtility.OpenDatabase(lobjConnection, Constants.General.DATABASE_MASTERS)
+        Using lobjCommand As Finisar.SQLite.SQLiteCommand = lobjConnection.CreateCommand()
+            lobjCommand.CommandText = "DROP TABLE IF EXISTS Securities; CREATE TABLE Securities (Id INTEGER, Symbol TEXT, Series TEXT, CompanyName TEXT, scriptcode INTEGER, " & Constants.NSESecurityBean.f_Token & " INTEGER)"
+            lobjCommand.ExecuteNonQuery()
+            For Each lstrScrip As String In parrScrips
+                lobjCommand.CommandText = "INSERT INTO Securities VALUES (" & lstrScrip.Split(" "c)(0) & ", '" & lstrScrip.Split(" "c)(1) & "', 'EQ', '" & lstrScrip.Split(" "c)(1) & " Ltd', -1, " & lstrScrip.Split(" "c)(0) & ")"
+                lobjCommand.ExecuteNonQuery()
+            Next
+        End Using
+        lobjConnection.Close()
+        If Utilities.UtilitiesHelper.UtilityScript.MastersConnection IsNot Nothing Then Utilities.UtilitiesHelper.UtilityScript.MastersConnection.Close()
+        Utilities.UtilitiesHelper.UtilityScript.MastersConnection = Nothing
+    End Sub
+
+    ''' <summary>
+    ''' The ribbon's auto order slicing (its handler), then in the slicing window an NSE equity buy
+    ''' of the scrip typed, sliced by the number of messages at the price typed.
+    ''' </summary>
+    Private Shared Sub Slice(ByVal pobjUser As User, ByVal pstrSymbol As String, ByVal pstrQuantity As String, ByVal pstrPrice As String, ByVal pstrMessages As String)
+        pobjUser.Add("the masters", Function(m)
+                                        AddSecuritiesToMasters("500 ACME", "501 ACORN")
+                                        m.BeginInvoke(New System.Action(Sub() GetType(frmMDI).GetMethod("mntATSAutoOrderSlicing_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(m, Nothing)))
+                                        Return True
+                                    End Function)
+        pobjUser.Add("the slicing window", Function(m)
+                                               Dim lobjWindow As frmOrderSlicing = Application.OpenForms.OfType(Of frmOrderSlicing)().FirstOrDefault(Function(f) f.Visible)
+                                               If lobjWindow Is Nothing Then Return False
+                                               lobjWindow.cmbExchange.SelectedItem = Constants.General.EX_NSE
+                                               lobjWindow.cmbMarket.SelectedItem = Constants.General.MKT_EQUITY
+                                               lobjWindow.cmbSymbol.Text = pstrSymbol
+                                               lobjWindow.txtBuySel.Text = Constants.General.BUY
+                                               lobjWindow.txtQuantity.Text = pstrQuantity
+                                               lobjWindow.cmbPriceType.SelectedItem = Constants.General.DEPTHVIEW_BUY_SELL
+                                               lobjWindow.txtPrice.Text = pstrPrice
+                                               lobjWindow.cmbSlicingType.SelectedItem = frmOrderSlicing.CONTINUOUS_SLICCINGE_TYPE_NO_OF_MESSAGE
+                                               lobjWindow.txtMessagesQty.Text = pstrMessages
+                                               lobjWindow.ueBroker.SetTxtBackOfficeId = "DEMO"
+                                               lobjWindow.BeginInvoke(New System.Action(AddressOf lobjWindow.btnSendSlicing.PerformClick))
+                                               Return True
+                                           End Function)
+    End Sub
+
+    ' Auto order slicing: a buy of 30 sliced into three messages goes to the server as three orders
+    ' of 10 at the price typed, which the order book (F3) lists.
+    <Fact>
+    Public Sub AnOrderSlicedIntoThreeShowsThreeOrdersInTheBook()
+        Dim lobjUser As New User()
+        Dim lobjRows As New List(Of Dictionary(Of String, String))
+        Slice(lobjUser, "ACME", "30", "100", "3")
+        lobjUser.Add("three slices sent", Function(m) lobjUser.Messages.Count >= 3)
+        lobjUser.Add("F3", Function(m)
+                               m.mntOrders_Click()
+                               Return True
+                           End Function)
+        lobjUser.Add("the order book", Function(m)
+                                           Dim lobjList As InheritedList.InheritedVirtualListfast = 큕.Globals.gfrmOrders.vsvlistOrders
+                                           lobjRows.Clear()
+                                           For lintRow As Integer = 0 To lobjList.GetItemCountNew() - 1
+                                               lobjRows.Add(Enumerable.Range(0, lobjList.Columns.Count).ToDictionary(Function(c) lobjList.Columns(c).Text, Function(c) lobjList.GetItemAtNew(lintRow, c)))
+                                           Next
+                                           Return lobjRows.Count >= 3
+                                       End Function)
+        lobjUser.Run()
+        Assert.Equal(3, lobjUser.Messages.Count)
+        Assert.All(lobjUser.Messages, Sub(t) Assert.Contains(Constants.General.BUY & " 10 @ 100 : ", t))
+        Assert.Equal(3, lobjRows.Count)
+        Assert.All(lobjRows, Sub(r) Assert.Equal({"ACME", "10", "100.00"}, {r("SYMBOL"), r("VOLUME"), r("PRICE")}))
+    End Sub
+
+    ' A scrip that the masters do not hold is refused by the window itself: nothing is sliced.
+    <Fact>
+    Public Sub AScripThatTheMastersDoNotHoldIsNotSliced()
+        Dim lobjUser As New User()
+        Slice(lobjUser, "NOSUCH", "30", "100", "3")
+        lobjUser.Add("the refusal", Function(m) lobjUser.Messages.Count > 0)
+        lobjUser.Run()
+        Assert.Contains(Constants.General.ERROR_NO_SCRIP_SELECTED, lobjUser.Messages.Single())
+    End Sub
+
 End Class

@@ -26,9 +26,8 @@ Partial Public Class frmUserMarginDetail
     ''' out again). Its filter panel would dock through the dock manager, which the build lacks.
     ''' </summary>
     Private Shared Sub SetFormScreenWithFormCollection(ByVal pobjForm As Form, ByVal pobjFilter As Control, ByVal pstrScreenId As String, ByVal pintDock As Integer, ByVal pobjDetails As Control, ByVal pobjDockManager As Object)
-        If HttpBean.FormCollection.ContainsKey(pobjForm.Name) Then Return
-        HttpBean.FormCollection.Add(pobjForm.Name, pobjForm)
-        HttpBean.CurFindCriteria += 1
+        If Not HttpBean.FormCollection.ContainsKey(pobjForm.Name) Then HttpBean.CurFindCriteria += 1
+        HttpBean.FormCollection(pobjForm.Name) = pobjForm
     End Sub
 
 End Class

@@ -16,6 +16,11 @@ namespace CommonFrontEnd
             base.OnStartup(e);
             AddResources();
             MemoryManager.OnLogonReplyReceived = MainWindowVM.MemoryManager_OnLogonReplyReceived;
+            // The terminal's type as the login's start (MainWindowVM.LoginInitiation) sets it where
+            // the back office is not allowed: the exchange's own terminal, whose login sends the
+            // registration and logon requests.
+            if (!MarketWatch.Shared.SessionData.GETInstance.IsBowAllowed)
+                MarketWatch.Shared.SessionData.GETInstance.IsZalvitroTerminal = true;
             MainWindow = new MainWindow();
             MainWindow.Show();
             MainWindowVM.GetInstance.LoginScreenClick(null);

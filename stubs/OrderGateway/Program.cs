@@ -1,7 +1,9 @@
 // Stand-in for the order gateway of 026_CommonFrontEnd (the exchange's order server that
 // MemoryManager.AsynchronousClient connects to on Bolt.ini's CommunicationPort), which can't be had.
 // It lays its messages out as the front end's Messages.xml says and answers on 127.0.0.1 from what
-// each request carries: user registration, logon (refused without a password) and logoff; orders
+// each request carries: user registration, logon and logoff, the change of a trader's password (a
+// trader's first logon sets the password its later logons must give; a refused logon or change
+// answers reply code 1); orders
 // (AUDCode A adds, U modifies, D deletes) are kept with order numbers of their own, an invalid one
 // is rejected with reply code -1 and its reason, and a buy and a sell of one scrip whose rates cross
 // trade, each side told by an online trade message. A keep-alive is not answered.
@@ -35,6 +37,7 @@ namespace OrderGateway
         {
             Layouts layouts = new Layouts(messagesFile);
             Book book = new Book();
+            Dictionary<string, string> passwords = new Dictionary<string, string>();
             TcpListener listener = new TcpListener(IPAddress.Loopback, port);
             listener.Start();
             new Thread(() =>
@@ -43,7 +46,7 @@ namespace OrderGateway
                 {
                     while (true)
                     {
-                        Session session = new Session(listener.AcceptTcpClient(), layouts, book);
+                        Session session = new Session(listener.AcceptTcpClient(), layouts, book, passwords);
                         new Thread(session.Run) { IsBackground = true }.Start();
                     }
                 }
@@ -296,14 +299,33 @@ namespace OrderGateway
         readonly NetworkStream stream;
         readonly Layouts layouts;
         readonly Book book;
+        /// <summary>Each trader's password by member and trader id, shared by all connections.</summary>
+        readonly Dictionary<string, string> passwords;
         public long MemberId, TraderId;
 
-        public Session(TcpClient client, Layouts layouts, Book book)
+        public Session(TcpClient client, Layouts layouts, Book book, Dictionary<string, string> passwords)
         {
             this.client = client;
             stream = client.GetStream();
             this.layouts = layouts;
             this.book = book;
+            this.passwords = passwords;
+        }
+
+        /// <summary>
+        /// Checks a password against the registered trader's: the first one given becomes the
+        /// trader's; a new one replaces it when the given one matched.
+        /// </summary>
+        bool CheckPassword(string password, string newPassword)
+        {
+            string user = MemberId + "/" + TraderId, known;
+            lock (passwords)
+            {
+                if (string.IsNullOrEmpty(password) || (passwords.TryGetValue(user, out known) && known != password))
+                    return false;
+                passwords[user] = newPassword ?? password;
+                return true;
+            }
         }
 
         public void Run()
@@ -340,12 +362,12 @@ namespace OrderGateway
                     Reply("EUserRegistrationReply", new Dictionary<string, object> { ["MessageTag"] = values["MessageTag"], ["SlotNo"] = values["SlotNo"], ["ErrorText"] = "Registered trader " + TraderId });
                     break;
                 case "ELogonRequest":
-                    bool refused = string.IsNullOrEmpty((string)values["Password"]);
+                    bool refused = !CheckPassword((string)values["Password"], null);
                     Reply("ELogonReply", new Dictionary<string, object>
                     {
                         ["MessageTag"] = values["MessageTag"],
-                        ["ReplyCode"] = refused ? -1 : 0,
-                        ["ReplyMsg"] = refused ? "No password given" : "Trader " + values["MessageTag"] + " logged on",
+                        ["ReplyCode"] = refused ? 1 : 0,
+                        ["ReplyMsg"] = refused ? "Invalid password of trader " + TraderId : "Trader " + values["MessageTag"] + " logged on",
                         ["Cent"] = now.ToString("yyyy").Substring(0, 2), ["Year"] = now.ToString("yyyy"), ["Month"] = now.ToString("MM"), ["Day"] = now.ToString("dd"),
                         ["Hour"] = now.ToString("HH"), ["Minute"] = now.ToString("mm"), ["Second"] = now.ToString("ss"),
                         ["Session"] = 1, ["TxPermitted"] = refused ? 0 : 1,
@@ -353,6 +375,15 @@ namespace OrderGateway
                     break;
                 case "ElogOffRequest":
                     Reply("ELogOffReply", new Dictionary<string, object> { ["MessageTag"] = values["MessageTag"], ["ReplyMsg"] = "Trader " + TraderId + " logged off" });
+                    break;
+                case "EChangePwdRequest":
+                    bool changed = !string.IsNullOrEmpty((string)values["NewPassword"]) && CheckPassword((string)values["OldPassword"], (string)values["NewPassword"]);
+                    Reply("EChangePwdReply", new Dictionary<string, object>
+                    {
+                        ["MessageTag"] = values["MessageTag"],
+                        ["ReplyCode"] = changed ? 0 : 1,
+                        ["ReplyMsg"] = changed ? "Password of trader " + TraderId + " changed" : "Old password of trader " + TraderId + " does not match",
+                    });
                     break;
                 case "EOrderRequest":
                     book.Apply(this, values);

@@ -71,7 +71,7 @@ namespace CommonFrontEnd.Tests
         }
     }
 
-    public class GatewayTests : IClassFixture<GatewayFixture>
+    public partial class GatewayTests : IClassFixture<GatewayFixture>
     {
         readonly GatewayFixture gateway;
 

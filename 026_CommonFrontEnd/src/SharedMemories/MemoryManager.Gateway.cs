@@ -55,6 +55,9 @@ namespace CommonFrontEnd.SharedMemories
                     case ELogOffUMS _:
                         responseProcessor = new ResponseProcessor(new LogOffUMS());
                         break;
+                    case EChangePwdReply _:
+                        responseProcessor = new ResponseProcessor(new ChangePassword());
+                        break;
                     default:
                         return;
                 }

@@ -71,6 +71,15 @@ namespace CommonFrontEnd.View.Login
             CommonFunctions.AddInWindowsDict(this);
         }
 
+        /// <summary>
+        /// Submits the change through the view model's command, which takes the old, new and
+        /// confirm password boxes in that order.
+        /// </summary>
+        private void btnSubmit_Click(object sender, RoutedEventArgs e)
+        {
+            ((CommonFrontEnd.ViewModel.Login.ChangePasswordViewModel)DataContext).btnChangePassword.Execute(System.Tuple.Create<object, object, object>(pwdOldPassword, pwdNewPassword, pwdConfirmPassword));
+        }
+
         private void NoCutCopyPaste(object sender, ExecutedRoutedEventArgs e)
         {
             // Handling Copy or Paste in the preview stage stops the TextBox from running it. Every

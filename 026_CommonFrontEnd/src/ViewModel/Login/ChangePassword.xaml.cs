@@ -134,6 +134,8 @@ namespace CommonFrontEnd.ViewModel.Login
             txtVisiblePasswordboxVisibility = b.wn.쌢심();
             txtVisibleNewPasswordboxVisibility = b.wn.쌢심();
             txtVisibleConfirmPasswordboxVisibility = b.wn.쌢심();
+            // The gateway's answer to the change shows as the window's reply.
+            CommonFrontEnd.SharedMemories.MemoryManager.ChangePassordResAction = reply => ReplyTextBox = reply.ReplyMsg;
             if (CommonFrontEnd.SharedMemories.ConfigurationMasterMemory.ConfigurationDict.ContainsKey(b.wn.싁싨()))
             {
                 BoltAppSettingsWindowsPosition wndPosition = new BoltAppSettingsWindowsPosition();

@@ -1,0 +1,75 @@
+using System;
+using System.Linq;
+using System.Threading;
+using CommonFrontEnd.Controller;
+using CommonFrontEnd.Model;
+using CommonFrontEnd.Model.Order;
+using CommonFrontEnd.Processor;
+using CommonFrontEnd.Processor.Order;
+using CommonFrontEnd.SharedMemories;
+using Xunit;
+
+namespace CommonFrontEnd.Tests
+{
+    /// <summary>
+    /// The login and change of password jobs against stubs/OrderGateway, through the processors
+    /// that the login screen and the change-password window call (their view models hold WPF
+    /// types, which Mono can't load).
+    /// </summary>
+    public partial class GatewayTests
+    {
+        /// <summary>
+        /// Runs an action on the screens' thread and waits up to a minute for what it names.
+        /// </summary>
+        void RunAndWait(Action action, WaitHandle done, string what)
+        {
+            gateway.Screens.BeginInvoke(System.Windows.Threading.DispatcherPriority.Normal, action);
+            Assert.True(done.WaitOne(60000), "no reply from the gateway: waited for " + what);
+        }
+
+        /// <summary>
+        /// The login screen's registration and logon (with the equity segment chosen) for a
+        /// trader; returns the logon reply the main window gets.
+        /// </summary>
+        LogonReply Logon(uint trader, string password)
+        {
+            LogonRequest request = new LogonRequest { MemberID = 310, TraderID = trader, Password = password, EquitySegChk = true };
+            LogonReply reply = null;
+            ManualResetEvent done = new ManualResetEvent(false);
+            MemoryManager.OnLogonReplyReceived = r => { reply = r; done.Set(); };
+            RunAndWait(() =>
+            {
+                SenderController.GetInstance.CheckAvailableMemory(new UserRegistration().Convert(request));
+                SenderController.GetInstance.CheckAvailableMemory(new LogOn().Convert(request));
+            }, done, "the logon reply of trader " + trader);
+            return reply;
+        }
+
+        [Fact]
+        public void LogonWithAnotherPasswordThanTheTradersIsRefused()
+        {
+            Assert.Equal(0, Logon(4472, "first123").ReplyCode);
+
+            LogonReply refused = Logon(4472, "wrong123");
+
+            // 1 is the code the main window takes as a refused logon (not logged in).
+            Assert.Equal(1, refused.ReplyCode);
+            Assert.Contains("password", refused.ReplyMsg);
+        }
+
+        [Fact]
+        public void ChangedPasswordIsTheOneTheNextLogonNeeds()
+        {
+            Assert.Equal(0, Logon(4473, "first123").ReplyCode);
+            ChangePasswordReply changed = null;
+            ManualResetEvent done = new ManualResetEvent(false);
+            MemoryManager.ChangePassordResAction = r => { changed = r; done.Set(); };
+            ChangePasswordRequest request = new ChangePasswordRequest { MemberID = 310, TraderID = 4473, Password = "first123", NewPassword = "second12" };
+            RunAndWait(() => SenderController.GetInstance.CheckAvailableMemory(new ChangePassword().Convert(request)), done, "the change of password's reply");
+
+            Assert.Equal(0, changed.ReplyCode);
+            Assert.Equal(1, Logon(4473, "first123").ReplyCode);
+            Assert.Equal(0, Logon(4473, "second12").ReplyCode);
+        }
+    }
+}

@@ -7,14 +7,15 @@ using CommonFrontEnd.Model.Order;
 using CommonFrontEnd.Processor;
 using CommonFrontEnd.Processor.Order;
 using CommonFrontEnd.SharedMemories;
+using CommonFrontEnd.ViewModel.Order;
 using Xunit;
 
 namespace CommonFrontEnd.Tests
 {
     /// <summary>
-    /// The login and change of password jobs against stubs/OrderGateway, through the processors
-    /// that the login screen and the change-password window call (their view models hold WPF
-    /// types, which Mono can't load).
+    /// The login, change of password and order book jobs against stubs/OrderGateway, through the
+    /// processors that the login screen, the change-password window and the order entry call (their
+    /// view models hold WPF types, which Mono can't load).
     /// </summary>
     public partial class GatewayTests
     {
@@ -70,6 +71,22 @@ namespace CommonFrontEnd.Tests
             Assert.Equal(0, changed.ReplyCode);
             Assert.Equal(1, Logon(4473, "first123").ReplyCode);
             Assert.Equal(0, Logon(4473, "second12").ReplyCode);
+        }
+
+        [Fact]
+        public void OrderFromTheOrderEntryIsInThePendingOrdersUntilDeleted()
+        {
+            PendingOrderClassicVM book = PendingOrderClassicVM.GETInstance;
+            OrderModel added = Send(Order(30));
+            OrderModel pending = book.PendingOrders.SingleOrDefault(o => o.MessageTag == added.MessageTag);
+            Assert.True(pending != null, "the order is not in the pending orders");
+            Assert.Equal(30, pending.PendingQuantity);
+
+            OrderModel delete = Order(30);
+            delete.OrderAction = "D";
+            delete.OrderId = pending.OrderNumber;
+            Send(delete);
+            Assert.DoesNotContain(book.PendingOrders, o => o.OrderNumber == pending.OrderNumber);
         }
     }
 }

@@ -42,6 +42,8 @@ namespace CommonFrontEnd.ViewModel.Order
             _EOErrorMsg = string.Empty;
             쌖싣 = string.Empty;
             쌖싈 = string.Empty;
+            // The segment list and the first segment chosen, as the window first shows them.
+            LoadOnStart();
         }
 
         #region Buy, sell and the submit buttons

@@ -72,10 +72,24 @@ namespace CommonFrontEnd.ViewModel.Order
                     Pendingcount = PendingOrders.Count;
                 }
             };
-            if (System.Windows.Application.Current?.Dispatcher != null && !System.Windows.Application.Current.Dispatcher.CheckAccess())
-                System.Windows.Application.Current.Dispatcher.BeginInvoke(update);
-            else
+            // The screens' thread is looked up in a step that is skipped where WPF can't load
+            // (Mono); there the book is updated on the reply's thread.
+            bool dispatched = false;
+            CommonFunctions.ScreenUpdate(() => dispatched = OnScreensThread(update));
+            if (!dispatched)
                 update();
+        }
+
+        /// <summary>
+        /// Hands the update to the application's thread when it runs elsewhere; false when the
+        /// caller is on that thread or there is no application.
+        /// </summary>
+        private static bool OnScreensThread(Action update)
+        {
+            if (System.Windows.Application.Current?.Dispatcher == null || System.Windows.Application.Current.Dispatcher.CheckAccess())
+                return false;
+            System.Windows.Application.Current.Dispatcher.BeginInvoke(update);
+            return true;
         }
 
         public void RemoveOrderFromCollection(OrderModel order)

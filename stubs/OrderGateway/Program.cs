@@ -3,10 +3,10 @@
 // It lays its messages out as the front end's Messages.xml says and answers on 127.0.0.1 from what
 // each request carries: user registration, logon and logoff, the change of a trader's password (a
 // trader's first logon sets the password its later logons must give; a refused logon or change
-// answers reply code 1); orders
-// (AUDCode A adds, U modifies, D deletes) are kept with order numbers of their own, an invalid one
-// is rejected with reply code -1 and its reason, and a buy and a sell of one scrip whose rates cross
-// trade, each side told by an online trade message. A keep-alive is not answered.
+// answers reply code 1); orders (AUDCode A adds, U modifies, D deletes) are kept with order numbers
+// of their own, an invalid one is rejected with reply code -1 and its reason, and a buy and a sell
+// of one scrip whose rates cross trade, each side told by an online trade message. A keep-alive is
+// not answered.
 //   OrderGateway.exe [port (6001)] [Messages.xml (the copy beside the program)]
 using System;
 using System.Collections.Generic;

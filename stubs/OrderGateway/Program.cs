@@ -4,7 +4,9 @@
 // each request carries: user registration, logon (refused without a password) and logoff; orders
 // (AUDCode A adds, U modifies, D deletes) are kept with order numbers of their own, an invalid one
 // is rejected with reply code -1 and its reason, and a buy and a sell of one scrip whose rates cross
-// trade, each side told by an online trade message. A keep-alive is not answered.
+// trade, each side told by an online trade message. A trader's trade download gets the trades of
+// the day of the logged-on trader, one message each, and then the end of the download. A keep-alive
+// is not answered.
 //   OrderGateway.exe [port (6001)] [Messages.xml (the copy beside the program)]
 using System;
 using System.Collections.Generic;
@@ -179,6 +181,7 @@ namespace OrderGateway
     class Book
     {
         readonly List<Order> orders = new List<Order>();
+        readonly List<Tuple<long, long, Dictionary<string, object>>> trades = new List<Tuple<long, long, Dictionary<string, object>>>();
         long lastOrder = 1000000, lastTrade;
 
         /// <summary>
@@ -266,8 +269,25 @@ namespace OrderGateway
                         ["ClientId"] = side.Client, ["TransactionType"] = side.Type, ["BuyOrSell"] = side.BuyOrSell,
                         ["TransactionId"] = side.Number, ["TransactionTag"] = side.Tag,
                     };
+                    trades.Add(Tuple.Create(side.Session.MemberId, side.Session.TraderId, record));
                     side.Session.Send("ETraderTradeOnlineUMS", 0, new Dictionary<string, object> { ["NoOfRecords"] = 1, ["lstETraderTradeOnlineUMSGrp"] = new[] { record } });
                 }
+            }
+        }
+
+        /// <summary>
+        /// Answers a trader's trade download: the reply, then each trade of the day of the
+        /// session's member and trader, then the end of the download with their count.
+        /// </summary>
+        public void Download(Session session, Dictionary<string, object> request)
+        {
+            lock (orders)
+            {
+                session.Reply("ETraderTradeReply", new Dictionary<string, object> { ["MessageTag"] = request["MessageTag"], ["ReplyCode"] = 0 });
+                var mine = trades.Where(t => t.Item1 == session.MemberId && t.Item2 == session.TraderId).Select(t => t.Item3).ToList();
+                foreach (Dictionary<string, object> record in mine)
+                    session.Send("ETraderTradeUMS", 0, new Dictionary<string, object> { ["MessageTag"] = request["MessageTag"], ["NoOfRecords"] = 1, ["lstETraderTradeUMSGrp"] = new[] { record } });
+                session.Send("ETraderTradeEndOfDownload", 0, new Dictionary<string, object> { ["MessageTag"] = request["MessageTag"], ["NoOfRecords"] = mine.Count });
             }
         }
 
@@ -356,6 +376,9 @@ namespace OrderGateway
                     break;
                 case "EOrderRequest":
                     book.Apply(this, values);
+                    break;
+                case "ETraderTradeRequest":
+                    book.Download(this, values);
                     break;
             }
         }

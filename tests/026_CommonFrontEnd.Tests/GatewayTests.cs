@@ -71,7 +71,15 @@ namespace CommonFrontEnd.Tests
         }
     }
 
-    public class GatewayTests : IClassFixture<GatewayFixture>
+    /// <summary>The tests that share the one gateway and front end of a GatewayFixture.</summary>
+    [CollectionDefinition(Name)]
+    public class GatewayCollection : ICollectionFixture<GatewayFixture>
+    {
+        public const string Name = "Gateway";
+    }
+
+    [Collection(GatewayCollection.Name)]
+    public class GatewayTests
     {
         readonly GatewayFixture gateway;
 

@@ -515,9 +515,10 @@ namespace CommonFrontEnd.Common
             ControllerOnline,
             Admin
         }
+        /// <summary>The message codes (Messages.xml) of the trades of a trade download.</summary>
         public enum ControllerIDEnum
         {
-            User_UnderlyingTrade_UMSReply,
+            User_UnderlyingTrade_UMSReply = 1028,
             Admin_UnderlyingTrade_UMSReply
         }
         public enum LineCapabilities

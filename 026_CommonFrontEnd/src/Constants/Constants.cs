@@ -111,7 +111,7 @@ namespace CommonFrontEnd
         public const string STRING_INT = "INT {0}";
         public const string PRECISION_4_STRING_FORMAT = "{0:0.0000}";
         public const string SELLER_ROLE = "seller_role";
-        public const string TRADER_ROLE = "trader_role";
+        public const string TRADER_ROLE = "trader";
         public const string DISPLAY_SPLIT_CHARACTER = "DISPLAY_SPLIT_CHARACTER";
         public const int MODULE_ID_112 = 112;
         // AdmDealerPasswordResetVM

@@ -44,14 +44,15 @@ namespace CommonFrontEnd.Global
 
         /// <summary>
         /// MaxDecimalPoint starts at 4. MarketMoverFrequency is 6 when the MarketMoverTime setting
-        /// is null or empty. Otherwise Convert.ToInt16 throws on non-numeric text or on values
+        /// is null or empty, or the main window's settings can't load (WPF under Mono). Otherwise Convert.ToInt16 throws on non-numeric text or on values
         /// above 32767. MainWindowVM.parser must be set before first use.
         /// </summary>
         public UtilityApplicationDetails()
         {
             _MaxDecimalPoint = 4;
-            _MarketMoverFrequency = string.IsNullOrEmpty(MainWindowVM.parser.GetSetting("MarketMoverTime", "no.seconds"))
-                ? 6 : Convert.ToInt16(MainWindowVM.parser.GetSetting("MarketMoverTime", "no.seconds"));//### Market Mover Time TWS
+            _MarketMoverFrequency = 6;
+            Common.CommonFunctions.ScreenUpdate(() => _MarketMoverFrequency = string.IsNullOrEmpty(MainWindowVM.parser.GetSetting("MarketMoverTime", "no.seconds"))
+                ? 6 : Convert.ToInt16(MainWindowVM.parser.GetSetting("MarketMoverTime", "no.seconds")));//### Market Mover Time TWS
         }
     }
 }

@@ -1110,9 +1110,8 @@ namespace CommonFrontEnd.Processor
         }
 
         /// <summary>
-        /// Forwards the raw trade to trader listeners, keyed by the session id with its first six
-        /// characters removed. A short session id or a null FreeText1 throws before the event is
-        /// raised.
+        /// Forwards the raw trade to trader listeners, keyed by its trader id. A null FreeText1
+        /// throws before the event is raised.
         /// </summary>
         public static void ProcessTraderTradeData(Object oTrade)
         {
@@ -1121,7 +1120,7 @@ namespace CommonFrontEnd.Processor
                 TradeUMS trade = new TradeUMS();
                 trade = (TradeUMS)oTrade;
 
-                string traderID = trade.RootPartyIDSessionID.ToString().Remove(0, 6);
+                string traderID = trade.TraderId.ToString();
                 string clientID = trade.FreeText1.Trim();
                 string clientType = Enum.GetName(typeof(Enumerations.AccountType), trade.AccountType);
                 long scripCode = trade.ScripCode;
@@ -1296,7 +1295,7 @@ namespace CommonFrontEnd.Processor
                 TradeUMS trade = new TradeUMS();
                 trade = (TradeUMS)oTrade;
 
-                string traderID = trade.RootPartyIDSessionID.ToString().Remove(0, 6);
+                string traderID = trade.TraderId.ToString();
                 string clientID = trade.FreeText1.Trim();
                 string clientType = Enum.GetName(typeof(Enumerations.AccountType), trade.AccountType);
                 long scripCode = trade.ScripCode;
@@ -1417,6 +1416,11 @@ namespace CommonFrontEnd.Processor
 
                 MemoryManager.NetPositionSWDemoDict.AddOrUpdate(key, objnetPosition,
                     (k, oldValue) => objnetPosition); //Item param is the new value for the key you want
+
+                // Listeners receive every scrip-wise entry of this scrip, as the client-wise
+                // rebuild hands on its client's entries.
+                if (OnTradeReceivedSW != null)
+                    OnTradeReceivedSW(scripCode.ToString(), MemoryManager.NetPositionSWDemoDict.Where(x => ((NetPosition)x.Value).ScripCode == scripCode).ToList());
                 // This path also raises TradeCount, but it does not touch
                 // ProcessNetPositionSWDemoCount, so it never lets OnTradeSWReceived fire.
                 TradeCount++;
@@ -1440,7 +1444,7 @@ namespace CommonFrontEnd.Processor
                 TradeUMS trade = new TradeUMS();
                 trade = (TradeUMS)oTrade;
 
-                string traderID = trade.RootPartyIDSessionID.ToString().Remove(0, 6);
+                string traderID = trade.TraderId.ToString();
                 string clientID = trade.FreeText1.Trim();
                 string clientType = Enum.GetName(typeof(Enumerations.AccountType), trade.AccountType);
                 long scripCode = trade.ScripCode;
@@ -1571,7 +1575,7 @@ namespace CommonFrontEnd.Processor
                 TradeUMS trade = new TradeUMS();
                 trade = (TradeUMS)oTrade;
 
-                string traderID = trade.RootPartyIDSessionID.ToString().Remove(0, 6);
+                string traderID = trade.TraderId.ToString();
                 string clientID = trade.FreeText1.Trim();
                 string clientType = Enum.GetName(typeof(Enumerations.AccountType), trade.AccountType);
                 long scripCode = trade.ScripCode;
@@ -1878,7 +1882,7 @@ namespace CommonFrontEnd.Processor
                 TradeUMS trade = new TradeUMS();
                 trade = (TradeUMS)oTrade;
 
-                string traderID = trade.RootPartyIDSessionID.ToString().Remove(0, 6);
+                string traderID = trade.TraderId.ToString();
                 string clientID = trade.FreeText1.Trim();
                 string clientType = Enum.GetName(typeof(Enumerations.AccountType), trade.AccountType);
                 long scripCode = trade.ScripCode;

@@ -512,11 +512,14 @@ namespace CommonFrontEnd.SharedMemories
                     // Trade Limits window is open.
                     if (UtilityRoles.GETInstance.Role != "S3")
                     {
+                        CommonFunctions.ScreenUpdate(() =>
+                        {
                         var existingWindow = Application.Current.Windows.OfType<TradeLimits>().FirstOrDefault();//To get Trade Limits Window
                         if (existingWindow != null)
                         {
                             ProjectedPLSTS.GetInstance.Calculate();
                         }
+                        });
                     }
                 }
             }

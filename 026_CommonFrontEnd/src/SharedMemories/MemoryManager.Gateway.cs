@@ -43,6 +43,124 @@ namespace CommonFrontEnd.SharedMemories
                     case ETraderTradeOnlineUMS trade:
                         new MsgProcessor(new TraderTradeProcessOnlineTrade()).ProcessMessage(trade);
                         return;
+                    // The trade downloads: the reply to the request, the day's trades, and the end
+                    // of the download, after which the trades are worked into the positions.
+                    case ETraderTradeReply _:
+                        new MsgProcessor(new TraderTradePersonalDownload()).ProcessMessage((EBaseTradeReply)reply);
+                        return;
+                    case ETraderTradeUMS _:
+                        new MsgProcessor(new TraderTradeProcessOfflineTrade()).ProcessMessage((EBaseTradeReply)reply);
+                        return;
+                    case ETraderTradeEndOfDownload _:
+                        new MsgProcessor(new TraderTradeEndOfDownload()).ProcessMessage((EBaseTradeReply)reply);
+                        ProcessOnlineTrade();
+                        return;
+                    case EAdminTradeReply _:
+                        new MsgProcessor(new AdminTradePersonalDownload()).ProcessMessage((EBaseTradeReply)reply);
+                        return;
+                    case EAdminTradeUMS _:
+                        new MsgProcessor(new AdminTradeProcessOfflineTrade()).ProcessMessage((EBaseTradeReply)reply);
+                        return;
+                    case EAdminTradeOnlineUMS _:
+                        new MsgProcessor(new AdminTradeProcessOnlineTrade()).ProcessMessage((EBaseTradeReply)reply);
+                        return;
+                    case EAdminEndOfDownload _:
+                        new MsgProcessor(new AdminTradeEndOfDownload()).ProcessMessage((EBaseTradeReply)reply);
+                        ProcessOnlineTrade();
+                        return;
+                    // The order downloads, each return and stop loss kind before the normal one it
+                    // derives from.
+                    case EOrderRetStopLossUMS _:
+                        orderPerResponseProcessor = new OrderPerResponseProcessor(new OrderRetStopPersonalDownload());
+                        orderPerResponseProcessor.ProcessResponse((EorderBaseReply)reply);
+                        return;
+                    case EOrderStopLossUMS _:
+                        orderPerResponseProcessor = new OrderPerResponseProcessor(new OrderStopLossPersonalDownload());
+                        orderPerResponseProcessor.ProcessResponse((EorderBaseReply)reply);
+                        return;
+                    case EOrderRetUMS _:
+                        orderPerResponseProcessor = new OrderPerResponseProcessor(new OrderRetPersonalDownload());
+                        orderPerResponseProcessor.ProcessResponse((EorderBaseReply)reply);
+                        return;
+                    case EOrderNomralUMS _:
+                        orderPerResponseProcessor = new OrderPerResponseProcessor(new OrderNormalPersonalDownload());
+                        orderPerResponseProcessor.ProcessResponse((EorderBaseReply)reply);
+                        return;
+                    // The exchange's own messages about orders.
+                    case ECancelledOrderUMS _:
+                        new OrderUMSProcessor(new CancelledOrder()).ProcessOrderUMS((EorderBaseReply)reply);
+                        return;
+                    case ERRMUMS _:
+                        new OrderUMSProcessor(new RRMOrder()).ProcessOrderUMS((EorderBaseReply)reply);
+                        return;
+                    case EOnlineReturnOrder _:
+                        new OrderUMSProcessor(new ReturnOrderUMS()).ProcessOrderUMS((EorderBaseReply)reply);
+                        return;
+                    case EMassCancelUMS _:
+                        new OrderUMSProcessor(new MassCancelUMS()).ProcessOrderUMS((EorderBaseReply)reply);
+                        return;
+                    case EIOCCancelOrderUMS _:
+                        new OrderUMSProcessor(new IOCCancelOrderUMS()).ProcessOrderUMS((EorderBaseReply)reply);
+                        return;
+                    case ESLTriggerUMS _:
+                        new OrderUMSProcessor(new SLTrigger()).ProcessOrderUMS((EorderBaseReply)reply);
+                        return;
+                    case EMemLevelPosUMS _:
+                        new OrderUMSProcessor(new PositionLimitNotification()).ProcessOrderUMS((EorderBaseReply)reply);
+                        return;
+                    case EMarketOrderUMS _:
+                        new OrderUMSProcessor(new MarketOrderUMS()).ProcessOrderUMS((EorderBaseReply)reply);
+                        return;
+                    case ECapitalInfoUMS capitalInfo:
+                        UMSProcessor.ProcessCapInfoUMS(capitalInfo);
+                        return;
+                    // Market information (member query) replies.
+                    case EPCASQUERYMKTINFOREPLY _:
+                        new MarketWatch.OrderDispatch.ResponseHandler(new MemberQuery()).Process((EBaseRequest)reply);
+                        return;
+                    case EAuctionMarketInfoReply _:
+                        new MarketWatch.OrderDispatch.AuctionResponseHandler(new MemberQuery()).Process((EBaseRequest)reply);
+                        return;
+                    case EOddLotQueryReply _:
+                        new MarketWatch.OrderDispatch.OddLotResponseHandler(new MemberQuery()).Process((EBaseRequest)reply);
+                        return;
+                    case EODDLOTDETBCAST _:
+                        new MarketWatch.OrderDispatch.OddLotBFResponseHandler(new MemberQuery()).Process((EBaseRequest)reply);
+                        return;
+                    // The auction's replies.
+                    case EAUCTIONCONNREPLY connection:
+                        new Processor.Auction.AuctionLoginReply().AuctionLoginResponse(connection);
+                        return;
+                    case EADDOrderReply _:
+                        new Processor.Auction.AuctionOrderResponseProcessor(new Processor.Auction.AddAuctionOrder()).ProcessResponse((EAuctionOrderBaseReply)reply);
+                        return;
+                    case EUpdateOrderReply _:
+                        new Processor.Auction.AuctionOrderResponseProcessor(new Processor.Auction.ModifyAuctionOrder()).ProcessResponse((EAuctionOrderBaseReply)reply);
+                        return;
+                    case EDeleteOrderReply _:
+                        new Processor.Auction.AuctionOrderResponseProcessor(new Processor.Auction.DeleteAuctionOrder()).ProcessResponse((EAuctionOrderBaseReply)reply);
+                        return;
+                    case EScripDetailUMS scripDetails:
+                        new Processor.Auction.AuctionOrderPerResponseProcessor(new Processor.Auction.AuctionPersonalDownload()).ProcessAuctionResponse(scripDetails);
+                        return;
+                    case EChangePwdReply _:
+                        responseProcessor = new ResponseProcessor(new ChangePassword());
+                        break;
+                    case ETraderPwdResetReply _:
+                        responseProcessor = new ResponseProcessor(new TraderPasswordReset());
+                        break;
+                    case EOTPgenerationUMS _:
+                        responseProcessor = new ResponseProcessor(new TraderOTPUMS());
+                        break;
+                    case EOTPValidationResponse _:
+                        responseProcessor = new ResponseProcessor(new OTPSend());
+                        break;
+                    case EAdminTraderOTPDetailResponse _:
+                        responseProcessor = new ResponseProcessor(new OTPAdminSend());
+                        break;
+                    case EAdminSubmitOTPResponse _:
+                        responseProcessor = new ResponseProcessor(new OTPAdminSubmitClick());
+                        break;
                     case EUserRegistrationReply _:
                         responseProcessor = new ResponseProcessor(new UserRegistration());
                         break;

@@ -11,14 +11,14 @@ namespace CommonFrontEnd.SharedMemories
     /// </summary>
     public static partial class MemoryManager
     {
-        /// <summary>Set when the login's start-up tasks have finished; the hot-key windows wait for it.</summary>
-        public static bool _taskCompletionFlag;
+        /// <summary>Set once the trades of the login's trade download are processed (IsProcessCompleted); the net position windows wait for it.</summary>
+        public static bool _taskCompletionFlag => IsProcessCompleted;
         /// <summary>Asks the user to confirm the block limits before the market watch opens.</summary>
         public static bool IsConfirmBlockLimitsMW;
         /// <summary>Set when the other terminal's position menu was chosen.</summary>
         public static bool IsOtherTerminalPositionMenueClick;
-        /// <summary>Whether the third (institution) socket is connected.</summary>
-        public static bool isSocket3Connected;
+        /// <summary>Whether the order gateway's socket is connected (AsynchronousClient.StartClient).</summary>
+        public static bool isSocket3Connected => MarketWatch.Shared.SessionData.GETInstance.IsScocketConnected;
         /// <summary>Whether the trade stream is written to the settings file (0: no).</summary>
         public static int WriteTWSFlag;
 

@@ -158,6 +158,13 @@ namespace CommonFrontEnd.SharedMemories
 
                         Int64 _TotalUnRealPL = item.clientData.Cast<NetPosition>().Sum(_netpos => _netpos.UnRealPL);
                         _NetPostionClinetView.UnRealPL = Convert.ToInt64(_TotalUnRealPL / Math.Pow(10, CommonFrontEnd.Global.UtilityApplicationDetails.GetInstance.MaxDecimalPoint));
+
+                        // The client's row replaces the one shown for it before.
+                        lock (collectionCWLockObject)
+                        {
+                            NetPositionCWDataCollection.Remove(NetPositionCWDataCollection.FirstOrDefault(_row => _row.ClientId == _NetPostionClinetView.ClientId && _row.ClientType == _NetPostionClinetView.ClientType));
+                            NetPositionCWDataCollection.Add(_NetPostionClinetView);
+                        }
                     }
 
 
@@ -308,6 +315,13 @@ namespace CommonFrontEnd.SharedMemories
                             _NetPositionSWView.BEPString = string.Format(CommonFrontEnd.Global.Constants.PRECISION_4_STRING_FORMAT, ((_NetPositionSWView.BEP) / Math.Pow(10, 4)));
                         else
                             _NetPositionSWView.BEPString = string.Format(CommonFrontEnd.Global.Constants.PRECISION_2_STRING_FORMAT, ((_NetPositionSWView.BEP) / Math.Pow(10, 4)));
+                    }
+
+                    // The scrip's row replaces the one shown for it before.
+                    lock (collectionSWLockObject)
+                    {
+                        NetPositionSWDataCollection.Remove(NetPositionSWDataCollection.FirstOrDefault(_row => _row.ScripCode == _NetPositionSWView.ScripCode));
+                        NetPositionSWDataCollection.Add(_NetPositionSWView);
                     }
                 }
             }

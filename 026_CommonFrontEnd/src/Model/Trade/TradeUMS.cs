@@ -725,11 +725,15 @@ namespace CommonFrontEnd.Model.Trade
             }
         }
 
+        /// <summary>
+        /// 1 for a buy, 2 for a sell; a trade that carries only its BSFlag (B or S) reads its side
+        /// from it.
+        /// </summary>
         public sbyte Side
         {
             get
             {
-                return this._side;
+                return this._side != 0 ? this._side : (sbyte)(BSFlag == "B" ? 1 : BSFlag == "S" ? 2 : 0);
             }
             set
             {

@@ -1,3 +1,5 @@
+using CommonFrontEnd.Model.ETIMessageStructure;
+
 namespace CommonFrontEnd.Processor.Order
 {
     /// <summary>
@@ -5,5 +7,8 @@ namespace CommonFrontEnd.Processor.Order
     /// </summary>
     public class OrderPerResponseProcessor
     {
+        IPersonalProcessor personalProcessor;
+        public OrderPerResponseProcessor(IPersonalProcessor Processor) => personalProcessor = Processor;
+        public void ProcessResponse(EorderBaseReply oEorderBaseReply) => personalProcessor.ProcessResponse(oEorderBaseReply);
     }
 }

@@ -83,9 +83,9 @@ namespace CommonFrontEnd.Processor.Trade
                     oTradeUMS.RateInRupeesString = string.Format("{0:0000.00}", oTradeUMS.RateInRupees);
                 }
                 oTradeUMS.QuantityMultiplier = scripMasterRow.QuantityMultiplier;
-                // Enum.Parse throws when segment is not a ScripSegment name, and the caller's
-                // catch then ends processing of the reply.
-                oTradeUMS.SegmentId = (int)Enum.Parse(typeof(ScripSegment), segment);
+                // Enum.Parse throws when segment is not a ScripSegment name (in any case), and the
+                // caller's catch then ends processing of the reply.
+                oTradeUMS.SegmentId = (int)Enum.Parse(typeof(ScripSegment), segment, true);
             }
             else
             {

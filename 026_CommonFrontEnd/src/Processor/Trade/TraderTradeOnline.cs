@@ -58,11 +58,14 @@ namespace CommonFrontEnd.Processor.Trade
             MemoryManager.EndOfDownloadCount = eEndOfDownload.NoOfRecords;
             oEndOfDownload.MessageTag = eEndOfDownload.MessageTag;
 
+            CommonFunctions.ScreenUpdate(() =>
+            {
             PersonalDownloadProgessWindow tradedownloadwindow = Application.Current.Windows.OfType<PersonalDownloadProgessWindow>().FirstOrDefault();
             if (tradedownloadwindow != null)
             {
                 tradedownloadwindow.Hide();
             }
+            });
         }
     } 
     #endregion
@@ -79,10 +82,12 @@ namespace CommonFrontEnd.Processor.Trade
             {
                 CommonFunctions.ValidateLimit("limits", 0, SharedMemories.Limit.TRDDNLD, CommonFunctions.GetSegmentID(tradeUMS.ScripCode), tradeUMS);
             }
-            if (MainWindowVM.AddOddLotUMSInMemory != null && MainWindowVM.AddOddLotUMSInMemory.Count > 0)
+            List<TradeUMS> oddLotTrades = null;
+            CommonFunctions.ScreenUpdate(() => oddLotTrades = MainWindowVM.AddOddLotUMSInMemory);
+            if (oddLotTrades != null && oddLotTrades.Count > 0)
             {
-                int newuUMSStart = MainWindowVM.AddOddLotUMSInMemory.Count;
-                foreach (var oddLotTrade in MainWindowVM.AddOddLotUMSInMemory)
+                int newuUMSStart = oddLotTrades.Count;
+                foreach (var oddLotTrade in oddLotTrades)
                 {
                     TradeUMS oddTrade = new TradeUMS();
                     oddTrade = oddLotTrade;
@@ -97,7 +102,7 @@ namespace CommonFrontEnd.Processor.Trade
             // With odd-lot trades in memory each one's order is updated by TraderCRCMail;
             // otherwise only the parsed trade's order, keyed by scrip code and transaction ID, is
             // updated.
-            if (MainWindowVM.AddOddLotUMSInMemory != null && MainWindowVM.AddOddLotUMSInMemory.Count > 0)
+            if (oddLotTrades != null && oddLotTrades.Count > 0)
             {
                 TraderCRCMail();
             }
@@ -132,7 +137,7 @@ namespace CommonFrontEnd.Processor.Trade
             {
                 UtilityTradeDetails.Onlinetrade = false;
                 if(!MainWindow.GETInstance.IsBOWLoggedIN)
-                    MainWindowVM.WriteLogFiles("OfflineTradeDownload", tradeUMS);
+                    CommonFunctions.ScreenUpdate(() => MainWindowVM.WriteLogFiles("OfflineTradeDownload", tradeUMS));
             }
         }
 
@@ -256,6 +261,8 @@ namespace CommonFrontEnd.Processor.Trade
                     }
                 }
 
+                CommonFunctions.ScreenUpdate(() =>
+                {
                 if (oTradeUMS.IsInstTrade && MainWindow.GETInstance.IsBOWLoggedIN)
                 {
                     int splitid = CommonFunctions.GetSplitID(oTradeUMS.TransactionTag);
@@ -293,6 +300,7 @@ namespace CommonFrontEnd.Processor.Trade
                         MemoryManager.SendInstituteTraderTradeRequest(MemoryManager.TradeMemoryConDict.Count - 1, -1,1);
                     }
                 }
+                });
             }
         }
     }

@@ -1,0 +1,93 @@
+using System;
+using System.Linq;
+using System.Threading;
+using System.Windows.Threading;
+using CommonFrontEnd.Model.Order;
+using CommonFrontEnd.Model.Trade;
+using CommonFrontEnd.Processor;
+using CommonFrontEnd.Processor.Order;
+using CommonFrontEnd.Processor.Trade;
+using CommonFrontEnd.SharedMemories;
+using Xunit;
+
+namespace CommonFrontEnd.Tests
+{
+    /// <summary>
+    /// The trade book and net position jobs against the stand-in gateway: the trades of the day
+    /// come back with the trader's trade download, and its end works them into the positions.
+    /// </summary>
+    [Collection(GatewayCollection.Name)]
+    public class TradeJobTests
+    {
+        const long Scrip = 500180;
+        readonly GatewayFixture gateway;
+
+        public TradeJobTests(GatewayFixture fixture)
+        {
+            gateway = fixture;
+        }
+
+        static OrderModel Order(string side, string client)
+        {
+            return new OrderModel { ScripCode = Scrip, OriginalQty = 10, Price = 10150, BuySellIndicator = side, OrderAction = "A", OrderType = "L", ClientId = client, ClientType = "CLIENT", OrderRetentionStatus = "EOD", Segment = "Equity" };
+        }
+
+        /// <summary>Runs an action on the screens' thread and waits for it to end.</summary>
+        void OnScreens(Action action)
+        {
+            ManualResetEvent done = new ManualResetEvent(false);
+            gateway.Screens.BeginInvoke(DispatcherPriority.Normal, new Action(() => { try { action(); } finally { done.Set(); } }));
+            Assert.True(done.WaitOne(60000), "waited a minute for the screens' thread");
+        }
+
+        /// <summary>Waits up to a minute for a condition, failing with what was waited for.</summary>
+        static void WaitFor(Func<bool> condition, string what)
+        {
+            for (int wait = 0; wait < 600 && !condition(); wait++)
+                Thread.Sleep(100);
+            Assert.True(condition(), "waited a minute for " + what);
+        }
+
+        [Fact]
+        public void TradeDownloadAfterLoginFillsTheTradeMemoryAndTheNetPositions()
+        {
+            MasterSharedMemory.objScripMasterDictAll[Scrip] = new ScripMasterAll { ScripCode = Scrip, ScripId = "RELIANCE", QuantityMultiplier = 1, Precision = 2 };
+            OnScreens(() =>
+            {
+                new OrderRequestProcessor(new AddOrder()).ProcessRequest(Order("B", "CLA"));
+                new OrderRequestProcessor(new AddOrder()).ProcessRequest(Order("S", "CLB"));
+            });
+            WaitFor(() => MemoryManager.TradeMemoryConDict.Values.OfType<TradeUMS>().Count(t => t.ScripCode == Scrip) == 2, "the crossing orders' trades");
+
+            // A new login starts with empty memories and asks for the day's trades
+            // (MainWindowVM.StartTradeDownload).
+            OnScreens(() =>
+            {
+                MemoryManager.InitializeDefaultMemory();
+                new TradeRequestProcessor(new TraderTradePersonalDownload()).ProcessRequest(new TradeRequest
+                {
+                    AppBeginSequenceNum = 1, AppEndSequenceNum = 1, Exchange = 1, Market = 1, PartitionID = 1,
+                    Hour = "0", Minute = "0", Second = "0", Filler = "0", MessageTag = 604
+                });
+            });
+            WaitFor(() => MemoryManager._taskCompletionFlag, "the end of the trade download");
+
+            Console.WriteLine("LOG count " + MemoryManager.TradeMemoryConDict.Count + " end " + MemoryManager.EndOfDownloadCount);
+            TradeUMS[] trades = MemoryManager.TradeMemoryConDict.Values.OfType<TradeUMS>().Where(t => t.ScripCode == Scrip).OrderBy(t => t.BSFlag).ToArray();
+            Assert.Equal(new[] { "CLA", "CLB" }, trades.Select(t => t.Client));
+            NetPosition buyer = (NetPosition)MemoryManager.NetPositionCWDemoDict["CLA_" + Scrip];
+            NetPosition seller = (NetPosition)MemoryManager.NetPositionCWDemoDict["CLB_" + Scrip];
+            Assert.Equal(10, buyer.NetQty);
+            Assert.Equal(-10, seller.NetQty);
+            Assert.Equal(10, ((NetPosition)MemoryManager.NetPositionSWDemoDict[Scrip + "_CLA"]).BuyQty);
+            Assert.Equal(10, ((NetPosition)MemoryManager.NetPositionSWDemoDict[Scrip + "_CLB"]).SellQty);
+
+            // The net position windows' rows: one a client, one a scrip.
+            Assert.Equal(new[] { "CLA", "CLB" }, NetPositionMemory.NetPositionCWDataCollection.Select(row => row.ClientId).OrderBy(id => id));
+            ScripWisePositionModel scrip = Assert.Single(NetPositionMemory.NetPositionSWDataCollection, row => row.ScripCode == Scrip);
+            Assert.Equal(10, scrip.BuyQty);
+            Assert.Equal(10, scrip.SellQty);
+            Assert.Equal(0, scrip.NetQty);
+        }
+    }
+}

@@ -8,6 +8,7 @@ using CommonFrontEnd.Processor;
 using CommonFrontEnd.Processor.Order;
 using CommonFrontEnd.Processor.Trade;
 using CommonFrontEnd.SharedMemories;
+using CommonFrontEnd.ViewModel.Trade;
 using Xunit;
 
 namespace CommonFrontEnd.Tests
@@ -27,9 +28,19 @@ namespace CommonFrontEnd.Tests
             gateway = fixture;
         }
 
-        static OrderModel Order(string side, string client)
+        /// <summary>
+        /// A buy of one client and a sell of another that cross on the gateway; waits for both
+        /// sides' trades in the trade memory.
+        /// </summary>
+        void Cross(long scrip)
         {
-            return new OrderModel { ScripCode = Scrip, OriginalQty = 10, Price = 10150, BuySellIndicator = side, OrderAction = "A", OrderType = "L", ClientId = client, ClientType = "CLIENT", OrderRetentionStatus = "EOD", Segment = "Equity" };
+            MasterSharedMemory.objScripMasterDictAll[scrip] = new ScripMasterAll { ScripCode = scrip, ScripId = "S" + scrip, QuantityMultiplier = 1, Precision = 2 };
+            OnScreens(() =>
+            {
+                foreach (string side in new[] { "B", "S" })
+                    new OrderRequestProcessor(new AddOrder()).ProcessRequest(new OrderModel { ScripCode = scrip, OriginalQty = 10, Price = 10150, BuySellIndicator = side, OrderAction = "A", OrderType = "L", ClientId = side == "B" ? "CLA" : "CLB", ClientType = "CLIENT", OrderRetentionStatus = "EOD", Segment = "Equity" });
+            });
+            WaitFor(() => MemoryManager.TradeMemoryConDict.Values.OfType<TradeUMS>().Count(t => t.ScripCode == scrip) == 2, "the crossing orders' trades");
         }
 
         /// <summary>Runs an action on the screens' thread and waits for it to end.</summary>
@@ -49,15 +60,23 @@ namespace CommonFrontEnd.Tests
         }
 
         [Fact]
+        public void TradeBookListsTheTradesOfTheTradeMemory()
+        {
+            Cross(500325);
+
+            // The view model that the trade book window (Saudas_Admin) lists the trades with.
+            AdminTradeViewVM book = new AdminTradeViewVM();
+            book.LoadTrades();
+            SaudasUMSModel[] rows = book.Trades.Where(row => row.ScripCode == 500325).OrderBy(row => row.BSFlag).ToArray();
+            Assert.Equal(new[] { "CLA", "CLB" }, rows.Select(row => row.Client));
+            Assert.All(rows, row => Assert.Equal(10, row.Qty));
+            Assert.Equal(rows[0].TradeId, rows[1].TradeId);
+        }
+
+        [Fact]
         public void TradeDownloadAfterLoginFillsTheTradeMemoryAndTheNetPositions()
         {
-            MasterSharedMemory.objScripMasterDictAll[Scrip] = new ScripMasterAll { ScripCode = Scrip, ScripId = "RELIANCE", QuantityMultiplier = 1, Precision = 2 };
-            OnScreens(() =>
-            {
-                new OrderRequestProcessor(new AddOrder()).ProcessRequest(Order("B", "CLA"));
-                new OrderRequestProcessor(new AddOrder()).ProcessRequest(Order("S", "CLB"));
-            });
-            WaitFor(() => MemoryManager.TradeMemoryConDict.Values.OfType<TradeUMS>().Count(t => t.ScripCode == Scrip) == 2, "the crossing orders' trades");
+            Cross(Scrip);
 
             // A new login starts with empty memories and asks for the day's trades
             // (MainWindowVM.StartTradeDownload).
@@ -72,7 +91,6 @@ namespace CommonFrontEnd.Tests
             });
             WaitFor(() => MemoryManager._taskCompletionFlag, "the end of the trade download");
 
-            Console.WriteLine("LOG count " + MemoryManager.TradeMemoryConDict.Count + " end " + MemoryManager.EndOfDownloadCount);
             TradeUMS[] trades = MemoryManager.TradeMemoryConDict.Values.OfType<TradeUMS>().Where(t => t.ScripCode == Scrip).OrderBy(t => t.BSFlag).ToArray();
             Assert.Equal(new[] { "CLA", "CLB" }, trades.Select(t => t.Client));
             NetPosition buyer = (NetPosition)MemoryManager.NetPositionCWDemoDict["CLA_" + Scrip];

@@ -15,7 +15,22 @@ namespace CommonFrontEnd.Global
 
         public bool Load_NetPositionScripWise { get; set; }
         public bool Load_NetPositionClientWise { get; set; }
-        public bool LoadManual_SaudasWindow { get; set; }
+        private bool loadManualSaudasWindow;
+
+        /// <summary>
+        /// Set by the trade book's menu (Saudas): the trade book window (Saudas_Admin) opens and
+        /// lists the trade memory, and clears it.
+        /// </summary>
+        public bool LoadManual_SaudasWindow
+        {
+            get { return loadManualSaudasWindow; }
+            set
+            {
+                loadManualSaudasWindow = value;
+                if (value)
+                    View.Trade.Saudas_Admin.ShowTradeBook();
+            }
+        }
         public int SelectedID { get; set; }
     }
 }

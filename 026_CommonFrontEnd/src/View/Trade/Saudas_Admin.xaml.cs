@@ -2,6 +2,7 @@ using CommonFrontEnd.Common;
 using CommonFrontEnd.ViewModel;
 using CommonFrontEnd.ViewModel.Trade;
 using System;
+using System.Linq;
 using System.Windows;
 using System.Windows.Input;
 namespace CommonFrontEnd.View.Trade
@@ -93,6 +94,28 @@ namespace CommonFrontEnd.View.Trade
             return;
         }
 
+
+        /// <summary>
+        /// Opens the trade book (the menu's Saudas sets UtilityTradeDetails.LoadManual_SaudasWindow):
+        /// the open window is raised, or a new one shown, and while the flag is set it lists the
+        /// trade memory and clears the flag.
+        /// </summary>
+        public static void ShowTradeBook()
+        {
+            Saudas_Admin saudas = Application.Current.Windows.OfType<Saudas_Admin>().FirstOrDefault() ?? new Saudas_Admin();
+            saudas.Owner = Application.Current.MainWindow;
+            CommonFunctions.GetWindowsLocation(saudas);
+            saudas.Show();
+            if (saudas.WindowState == WindowState.Minimized)
+                saudas.WindowState = WindowState.Normal;
+            saudas.Activate();
+            CommonFunctions.AddInWindowsDict(saudas);
+            if (Global.UtilityTradeDetails.GetInstance.LoadManual_SaudasWindow)
+            {
+                ((AdminTradeViewVM)saudas.DataContext).LoadTrades();
+                Global.UtilityTradeDetails.GetInstance.LoadManual_SaudasWindow = false;
+            }
+        }
 
         /// <summary>
         /// Clicking re-adds the window to the dictionary, which moves it to the most recent entry.

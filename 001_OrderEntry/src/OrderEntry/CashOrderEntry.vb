@@ -103,7 +103,7 @@ Namespace OrderEntry
             End If
             Dim lobjKeys As New List(Of String), lobjValues As New List(Of String)
             AddFields(lobjKeys, lobjValues)
-            If Not OrderEntryServer.SendOrder(Me, lobjKeys, lobjValues, pstrMessage) Then
+            If Not OrderEntryServer.SendOrder(Me, lobjKeys, lobjValues, pstrMessage, pintErrorCode) Then
                 OrderEntryState = ORDER_ENTRY_STATE.ValidationRequired
                 Return False
             End If

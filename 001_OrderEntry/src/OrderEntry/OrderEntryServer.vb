@@ -77,13 +77,17 @@ Namespace OrderEntry
 
         ''' <summary>
         ''' Sends a new order (mode other than Modify) or the change of a pending one. On success the
-        ''' order number of the reply is kept on the order and the message names it.
+        ''' order number of the reply is kept on the order and the message names it; a refusal gives
+        ''' its reason and the error code that follows it in the reply (5 asks the order row for the
+        ''' surveillance confirmation), or 0 where it carries none.
         ''' </summary>
-        Friend Function SendOrder(ByVal pobjOrder As OrderInfo, ByVal pobjKeys As List(Of String), ByVal pobjValues As List(Of String), ByRef pstrMessage As String) As Boolean
+        Friend Function SendOrder(ByVal pobjOrder As OrderInfo, ByVal pobjKeys As List(Of String), ByVal pobjValues As List(Of String), ByRef pstrMessage As String,
+                                  Optional ByRef pintErrorCode As Integer = 0) As Boolean
             Dim lstrServlet As String = If(pobjOrder.Mode = OrderMode.Modify, OrderConstants.URL_EDIT_ORDER, OrderConstants.URL_ADD_ORDER)
             Dim lobjReply As RecordSplitter.RecordHelper = Post(lstrServlet, pobjKeys, pobjValues)
             If lobjReply.getField(0, 0).Trim() <> General.SUCCESS_FLAG Then
                 pstrMessage = lobjReply.getField(0, 1)
+                Integer.TryParse(lobjReply.getField(0, 2), pintErrorCode)
                 Return False
             End If
             pobjOrder.OrderNumber = lobjReply.getField(0, 1)

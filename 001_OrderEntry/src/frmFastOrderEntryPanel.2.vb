@@ -47,11 +47,12 @@ Partial Public Class frmFastOrderEntryPanel
         ' preference.
         PRO_CLIENT_INDICATOR = Globals.blnDefaultProIndicator
         OnResponseReturned = New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf readResponse)
+        OrderCashResponseCallbackHTTP = OnResponseReturned
         SetControlProperties(Me.Controls)
         ' Removing the handler before adding it leaves exactly one subscription, even if one was
         ' attached earlier. RemoveHandler does nothing when the handler is not attached.
-        RemoveHandler txtPrice.TextChanged, AddressOf txtPrice_TextChanged
-        AddHandler txtPrice.TextChanged, AddressOf txtPrice_TextChanged
+        RemoveHandler txtPrice.TextChanged, AddressOf Txt_Price_TextChanged_Handler
+        AddHandler txtPrice.TextChanged, AddressOf Txt_Price_TextChanged_Handler
     End Sub
 
 #Region "Properties"

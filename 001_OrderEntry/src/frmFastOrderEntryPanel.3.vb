@@ -38,7 +38,8 @@ Partial Public Class frmFastOrderEntryPanel
             End If
 
 
-            CObj(ListObjectInstanceForTextColor).mdiScriptInstances_Grongping_TextColor(MainMenuMW.mdiScriptInstances(exchange), ListObjectInstanceForTextColor, 31) 'Change Grouping order text color
+            ' The order preferences of the exchange, market and side (31 slots), which the set-up and the checks read.
+            Array.Copy(MainMenuMW.mdiScriptInstances(exchange), InfoTypes, 31)
 
             'Open Loader
             btnTicket.Text = AppConstants.OPEN_LOADER
@@ -66,6 +67,7 @@ Partial Public Class frmFastOrderEntryPanel
                 mTickSize = mCashOrderInfo.SecurityInfo.TickSize
 
             End If
+            HoldCashOrder()
 
             btnBuySell.Text = mCashOrderInfo.BuySellIndicator
 

@@ -15,7 +15,7 @@ Partial Public Class frmFastOrderEntryPanel
     Private Negative_Price As Boolean
     Private strBuydColor As String
     Private strSellColor As String
-    Private arrOrderTypes() As String
+    Private arrOrderTypes(30) As String
 
     'Declare a windows API to set the focus on the control that is active
 
@@ -28,14 +28,14 @@ Partial Public Class frmFastOrderEntryPanel
         Try
 
             Dim strOptions As String
-            strOptions = pobjDerOrderInfo.ExchangeID & Constants.Delimiter.DELIMETER_HASH & pobjDerOrderInfo.MarketID & Constants.Delimiter.DELIMETER_HASH
+            strOptions = pobjDerOrderInfo.ExchangeID & Constants.Delimiter.PIPE_CHAR & pobjDerOrderInfo.MarketID & Constants.Delimiter.PIPE_CHAR
             If pobjDerOrderInfo.BuySellIndicator = Constants.General.BUY Then
                 strOptions = strOptions & Constants.General.BUY_VALUE
             Else
                 strOptions = strOptions & Constants.General.SELL_VALUE
             End If
             ' The indexes read below (17, 18 and 27) assume this 31-entry settings layout, which
-            ' is keyed by exchange ID, market ID and a buy or sell value joined with the hash
+            ' is keyed by exchange ID, market ID and a buy or sell value joined with the pipe
             ' delimiter.
             arrOrderTypes.Copy(g_DicOrderTypes(strOptions), arrOrderTypes, 31)
 
@@ -78,6 +78,7 @@ Partial Public Class frmFastOrderEntryPanel
             End If
 
             spreadIndic = DerOrderInfo.ContractInfo.IsSpreadContract
+            HoldContractOrder()
 
             Dim isNegtive As Boolean = Not DerOrderInfo.ContractInfo Is Nothing AndAlso _
                 Not DerOrderInfo.ContractInfo.NegativeFlag Is Nothing AndAlso _

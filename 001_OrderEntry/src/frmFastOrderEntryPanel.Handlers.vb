@@ -21,6 +21,11 @@ Partial Public Class frmFastOrderEntryPanel
         End If
     End Sub
 
+    ''' <summary>The order button does what Enter does: the order typed is checked and, when valid, sent.</summary>
+    Private Sub btnSend_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSend.Click
+        If ValidFormData() Then OrderConfirm()
+    End Sub
+
     ''' <summary>
     ''' The designer makes the panel's controls under other names than its code reads them by: the
     ''' client box, the order button and the order type list are the designer's; the choices it does

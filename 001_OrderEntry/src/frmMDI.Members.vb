@@ -679,10 +679,10 @@ Partial Public Class frmMDI
     Private objfrmOFSOrderEntry As frmOFS
     Private objDataSetARR As Object
     Private frmMultiLegOrderEntry As frmMultilegOrderEntryPanel
-    ''' <summary>The user's fast order entry setting, kept with the other user settings in 퀿퀫.</summary>
+    ''' <summary>The user's fast order entry setting, which the login reads with the user's settings (GetUserSettings).</summary>
     Private ReadOnly Property gblnFastOrderEntry As Boolean
         Get
-            Return 큕.퀭.퀿퀫
+            Return gblnShowFastOrderEntryPanel
         End Get
     End Property
     Private frmFOFE As frmFastOrderEntryPanel

@@ -383,6 +383,11 @@ Partial Public Class frmMDI
     ''' </summary>
     Private Sub PlaceOrder(ByVal pintBuySellIndicator As Integer, ByVal pintMarketId As Integer, ByVal pstrKey As String, ByVal pblnIsDerivative As Boolean, ByVal pblnBestPrice As Boolean)
         Try
+            ' With fast order entry set, the scrip chosen in the active market watch goes to the fast order panel.
+            If gblnFastOrderEntry AndAlso pstrKey Is Nothing AndAlso SelectedScripKeys().Length = 1 Then
+                PlaceOrderForScrips(CStr(pintBuySellIndicator), CStr(pintMarketId), pblnBestPrice)
+                Return
+            End If
             Dim lobjOrderInfo As OrderEntry.OrderInfo
             Dim lblnCash As Boolean = CStr(pintMarketId) = Constants.General.MKT_EQUITY_VALUE
             If lblnCash Then

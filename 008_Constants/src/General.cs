@@ -49,7 +49,8 @@ namespace Constants
         public const String FIELD_SEPERATOR = "|";
         public const String FIELD_TOKEN = "FIELD_TOKEN";
         public const Int32 HTTP_TIMEOUT_MIN = 60000;
-        public const String NOERROR = "0";
+        // What the order screens' validators (Utilities.UtilityValidateChar) answer for a valid value.
+        public const String NOERROR = "VALID";
         public const String OK = "OK";
         public const String PERM_DELIMETER = "|";
         public const String PIPE_SEPERATOR = "|";

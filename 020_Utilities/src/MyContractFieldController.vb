@@ -447,6 +447,8 @@ Public Class MyContractFieldController
                 mobjContractColl.Add(New ContractField(lobjEquity.Key, 1, "Symbol", Constants.SecurityBean.f_Symbol))
                 mobjContractColl.Add(New ContractField(lobjEquity.Key, 1, "SERIES", Constants.SecurityBean.f_Series))
                 mobjContractColl.Add(New ContractField(lobjEquity.Key, 1, "Name", Constants.SecurityBean.f_CompanyName))
+                mobjContractColl.Add(New ContractField(lobjEquity.Key, 1, "BoardLotQuantity", Constants.NSESecurityBean.f_BoardLotQuantity))
+                mobjContractColl.Add(New ContractField(lobjEquity.Key, 1, "TickSize", Constants.NSESecurityBean.f_TickSize))
             Next
 
         Catch ex As Exception

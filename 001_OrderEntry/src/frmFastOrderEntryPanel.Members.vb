@@ -677,8 +677,16 @@ Partial Class frmFastOrderEntryPanel
 
     Friend WithEvents UserAccountInfoFast As New GUI.cmpTextbox
 
-    Friend Function validateForProtPercentage(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing) As Boolean
-        Return Nothing
+    ''' <summary>
+    ''' The order's price may be at most the protection percentage away from the scrip's last
+    ''' traded price, when the feed has one; a price further away is refused with its reason.
+    ''' </summary>
+    Friend Function validateForProtPercentage(ByVal pdblPercent As Double, ByRef pstrError As String) As Boolean
+        Dim lobjOrder As OrderEntry.OrderInfo = CType(fastInstrument, OrderEntry.OrderInfo)
+        Dim ldblLast As Double = MarketQuotes.Instance.GetLTPFromHash(lobjOrder.Token, lobjOrder.ExchangeID, lobjOrder.MarketID)
+        If ldblLast <= 0 OrElse Math.Abs(CDbl(lobjOrder.Price) - ldblLast) <= ldblLast * pdblPercent / 100 Then Return True
+        pstrError = "The price is more than " & pdblPercent & "% away from the last traded price " & ldblLast
+        Return False
     End Function
 
     ''' <summary>

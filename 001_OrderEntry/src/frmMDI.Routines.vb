@@ -169,6 +169,9 @@ Partial Public Class frmMDI
     Private Sub ShowAuctionMarketByPrice(ByVal e As KeyEventArgs)
         OpenMenuWindow(Of frmAuctionMBP)()
     End Sub
+    Public Sub ShowBSEEGRAuctionMarketByPrice(ByVal e As KeyEventArgs)
+        OpenMenuWindow(Of frmBSEEGRAuctionMBP)()
+    End Sub
     Private Sub OpenBasketOrderMaintance(ByVal e As KeyEventArgs)
         OpenCreateBasket(e)
     End Sub

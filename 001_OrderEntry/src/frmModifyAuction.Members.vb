@@ -5,14 +5,27 @@ Partial Class frmModifyAuction
 
     Friend AllowOrderbookingForProAndClient As Boolean
 
-    Friend Sub ApplyFontSizeMyForm(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
+    ''' <summary>The program's font size routine, under the name this window calls it by.</summary>
+    Friend Sub ApplyFontSizeMyForm(ByVal pobjControl As Control, ByVal pdecFontSize As Decimal)
+        큕.Globals.ApplyFontSize(pobjControl, pdecFontSize)
     End Sub
 
-    Friend Const ButtonBackColorBlue As String = "ButtonBackColorBlue"
-
-    Friend Const ButtonBackColorGreen As String = "ButtonBackColorGreen"
-
-    Friend Const ButtonBackColorRed As String = "ButtonBackColorRed"
+    ''' <summary>The program's button colour (its theme's, read at start), a component each.</summary>
+    Friend ReadOnly Property ButtonBackColorRed As Integer
+        Get
+            Return gintMajorGrade1R
+        End Get
+    End Property
+    Friend ReadOnly Property ButtonBackColorGreen As Integer
+        Get
+            Return gintMajorGrade1G
+        End Get
+    End Property
+    Friend ReadOnly Property ButtonBackColorBlue As Integer
+        Get
+            Return gintMajorGrade1B
+        End Get
+    End Property
 
     Friend Const CLIENT_ORDER As String = "CLIENT_ORDER"
 

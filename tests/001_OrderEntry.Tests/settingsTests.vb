@@ -1,0 +1,131 @@
+Imports System.Diagnostics
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports Xunit
+
+''' <summary>
+''' The user settings, auction, payment and deposit and MTM jobs of the main window, each started as
+''' the ribbon starts it (the handler that InitializeMenu wires) in the logged-in program, against
+''' the stand-in trading server.
+''' </summary>
+Public Class settingsTests
+
+    ''' <summary>
+    ''' Plays the user's steps, each named by what it waits for and tried on the program's thread
+    ''' (outside the timer's tick) until it returns True; a step that waits longer than 90 seconds
+    ''' ends the run and is named in Failure. A message that opens meanwhile is read (its texts go to
+    ''' Messages) and answered with its first button.
+    ''' </summary>
+    Private Class Player
+        Public ReadOnly Messages As New List(Of String)
+        Public Failure As String
+        Private ReadOnly mobjSteps As New Queue(Of KeyValuePair(Of String, Func(Of frmMDI, Boolean)))
+        Private ReadOnly mobjClock As New Stopwatch()
+        Private mblnBusy As Boolean
+
+        Public Sub [Step](ByVal pstrWaitsFor As String, ByVal pobjStep As Func(Of frmMDI, Boolean))
+            mobjSteps.Enqueue(New KeyValuePair(Of String, Func(Of frmMDI, Boolean))(pstrWaitsFor, pobjStep))
+        End Sub
+
+        Public Function Tick(ByVal pobjMain As frmMDI, ByVal pobjTexts As List(Of String)) As Boolean
+            Dim lobjModal As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.Modal)
+            If lobjModal IsNot Nothing Then
+                Messages.Add(String.Join(" ", ProgramRun.Texts(lobjModal)))
+                ProgramRun.Buttons(lobjModal).First().PerformClick()
+                Return False
+            End If
+            If mblnBusy Then Return False
+            If mobjSteps.Count = 0 Then Return True
+            If Not mobjClock.IsRunning Then mobjClock.Start()
+            If mobjClock.Elapsed.TotalSeconds > 90 Then
+                Failure = "waited 90 s for: " & mobjSteps.Peek().Key & "; messages: " & String.Join(" / ", Messages)
+                mobjSteps.Clear()
+                Return True
+            End If
+            mblnBusy = True
+            pobjMain.BeginInvoke(New System.Action(
+                Sub()
+                    Try
+                        If mobjSteps.Peek().Value(pobjMain) Then
+                            mobjSteps.Dequeue()
+                            mobjClock.Reset()
+                        End If
+                    Catch ex As Exception
+                        Failure = mobjSteps.Peek().Key & ": " & ex.ToString()
+                        mobjSteps.Clear()
+                    Finally
+                        mblnBusy = False
+                    End Try
+                End Sub))
+            Return False
+        End Function
+
+        ''' <summary>Logs in as DEMO, plays the steps and fails the test with the step that did not come.</summary>
+        Public Sub Run()
+            ProgramRun.LogIn("DEMO", "demo123", False, AddressOf Tick)
+            Assert.True(Failure Is Nothing AndAlso mobjSteps.Count = 0, If(Failure, "the run ended before: " & If(mobjSteps.Count > 0, mobjSteps.Peek().Key, "")))
+        End Sub
+    End Class
+
+    ''' <summary>Calls a handler of the main window by name, as the ribbon's event calls it.</summary>
+    Private Shared Function Menu(ByVal pstrHandler As String) As Func(Of frmMDI, Boolean)
+        Return Function(pobjMain)
+                   GetType(frmMDI).GetMethod(pstrHandler, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic, Nothing, Type.EmptyTypes, Nothing).Invoke(pobjMain, Nothing)
+                   Return True
+               End Function
+    End Function
+
+    Private Shared Function Open(Of T As Form)() As T
+        Return Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
+    End Function
+
+    ''' <summary>A control of a window by its name (a field, or the property of a WithEvents field).</summary>
+    Private Shared Function Field(Of T)(ByVal pobjForm As Object, ByVal pstrName As String) As T
+        Const lintAll As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
+        Dim lobjProperty As PropertyInfo = pobjForm.GetType().GetProperty(pstrName, lintAll)
+        If lobjProperty IsNot Nothing Then Return CType(lobjProperty.GetValue(pobjForm), T)
+        Return CType(pobjForm.GetType().GetField(pstrName, lintAll).GetValue(pobjForm), T)
+    End Function
+
+    ' The EGR auction list asks the server for the auctions of its exchange and market when it
+    ' opens, and shows the server's answer (the stand-in runs no auction).
+    <Fact>
+    Public Sub TheAuctionListShowsTheServersAnswerForItsExchangeAndMarket()
+        Using New ProgramRun.StandInSetup()
+            Dim lobjPlayer As New Player()
+            lobjPlayer.Step("the ribbon's EGR auctions", Menu("EGROrderMatching_Click"))
+            lobjPlayer.Step("the server's answer over the auction list", Function(m) Open(Of frmListBSEEGRAuction)() IsNot Nothing AndAlso lobjPlayer.Messages.Count > 0)
+            lobjPlayer.Run()
+            Assert.Contains(lobjPlayer.Messages, Function(t) t.Contains("No auction runs on exchange " & Constants.General.EX_ZALVITRO_VALUE & ", market " & Constants.General.MKT_EGR_VALUE))
+        End Using
+    End Sub
+
+    ' The auction order window sends the offer typed (account, quantity, price) for its auction and
+    ' shows the server's answer; an empty account is caught by the window before anything is sent.
+    <Fact>
+    Public Sub TheAuctionOrderWindowSendsTheOfferAndCatchesAnEmptyAccount()
+        Using New ProgramRun.StandInSetup()
+            Dim lobjPlayer As New Player()
+            lobjPlayer.Step("the ribbon's NSE auctions", Menu("NSEOrderMatching_Click"))
+            lobjPlayer.Step("the auction order window, saved with no account", Function(m)
+                                                                                       Dim lfrmAuction As frmModifyAuction = Open(Of frmModifyAuction)()
+                                                                                       If lfrmAuction Is Nothing Then Return False
+                                                                                       lfrmAuction.txtQtyDisplay.Text = "5"
+                                                                                       lfrmAuction.txtPriceDisplay.Text = "101"
+                                                                                       lfrmAuction.btnSave.PerformClick()
+                                                                                       Return True
+                                                                                   End Function)
+            lobjPlayer.Step("the window's message on the empty account", Function(m) lobjPlayer.Messages.Count > 0)
+            lobjPlayer.Step("the offer saved with the account", Function(m)
+                                                                    Dim lfrmAuction As frmModifyAuction = Open(Of frmModifyAuction)()
+                                                                    lfrmAuction.ctlBackOfficeId.SetTxtBackOfficeId = "DEMO"
+                                                                    lfrmAuction.btnSave.PerformClick()
+                                                                    Return True
+                                                                End Function)
+            lobjPlayer.Step("the server's answer", Function(m) lobjPlayer.Messages.Count > 1)
+            lobjPlayer.Run()
+            Assert.Equal({frmModifyAuction.NO_SUBUSER, "No auction 0 runs on the exchange"}, lobjPlayer.Messages.Select(Function(t) t.Trim()).ToArray())
+        End Using
+    End Sub
+
+End Class

@@ -183,9 +183,10 @@ Partial Public Class frmListBankTransactions
                                ByVal pstrAggregate As String, _
                                ByVal pstrStatus As String)
         Dim objScript As IScript = Nothing
-        ' The contract is looked up only when exchange, token and market are all non-zero.
-        ' Otherwise objScript stays Nothing and the list is always reloaded.
-        If CDbl(pstrExchangeId) <> 0 AndAlso CDbl(pstrToken) <> 0 AndAlso CDbl(pstrMarketId) <> 0 Then
+        ' The contract is looked up only when exchange, token and market are all non-zero (an
+        ' empty one, as the payments list sends them, is zero). Otherwise objScript stays Nothing
+        ' and the list is always reloaded.
+        If Val(pstrExchangeId) <> 0 AndAlso Val(pstrToken) <> 0 AndAlso Val(pstrMarketId) <> 0 Then
             objScript = FastTrade.Scripts.GetScript(CInt(pstrExchangeId), CLng(pstrToken), CInt(pstrMarketId))
         End If
         Dim blnDublicateOrder As Boolean = IsDublicateScreenOpened(objScript)

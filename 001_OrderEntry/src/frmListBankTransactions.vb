@@ -14,7 +14,8 @@ Partial Public Class frmListBankTransactions
     Public Event ResendTransEvent As ResendTransEventEventHandler
     Private 퀡퀖 As LocalDb.ScreenSQL
     Private 퀡큋 As LocalDb.ScreenSQL
-    Public mStrStatus(,) As String
+    ''' <summary>The status filter's codes and texts, those of the order book whose screen this one copies.</summary>
+    Public mStrStatus(,) As String = {{Constants.General.FILTER_ANY_VALUE, Constants.General.ALL}, {"1", "PENDING"}, {"2", "PART TRADED"}, {"3", "TRADED"}, {"4", "REJECTED"}, {"5", "CANCELLED"}}
     Private 퀡퀻 As Boolean
     Private 퀡큟 As Boolean
 #Region "ZALRORO Binding Function "

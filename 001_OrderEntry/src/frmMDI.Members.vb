@@ -474,7 +474,13 @@ Partial Public Class frmMDI
         End Set
     End Property
     Private frmOBRMS As frmUserMarginDetail
-    Private gblnEnableOB_AlertModule As Boolean
+    ''' <summary>The setting of its name in the program's settings (App.config): the deposit screens open only when it is on.</summary>
+    Private ReadOnly Property gblnEnableOB_AlertModule As Boolean
+        Get
+            Dim lblnOn As Boolean
+            Return Boolean.TryParse(System.Configuration.ConfigurationManager.AppSettings("EnableOB_AlertModule"), lblnOn) AndAlso lblnOn
+        End Get
+    End Property
     ''' <summary>The index box update and the forced log-out, run on the window's thread from the feed's.</summary>
     Private Delegate Sub UpdateIndexControlDeletgate(ByVal pobjIndice As Utilities.UtilitiesHelper.Indices)
     Private Delegate Sub LogOffDelegate(ByVal pintMode As Integer, ByVal pstrMessage As String, ByVal pblnAsk As Boolean)

@@ -7,7 +7,12 @@ Partial Public Class frmUserDeposit
 
     Friend Shared CBOxExchangeSegent1 As Object
 
-    Friend Shared CommonPickUpList As Object
+    ''' <summary>The session's exchange, market and segment tables.</summary>
+    Friend Shared ReadOnly Property CommonPickUpList As Utilities.UtilitiesHelper.UtilityEMS
+        Get
+            Return gobjUtilityEMS
+        End Get
+    End Property
 
     Friend Shared ctlBackOffice As Object
 
@@ -23,7 +28,15 @@ Partial Public Class frmUserDeposit
     Friend Shared Sub InitializeDepositControls(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Shared Language As Object
+    ''' <summary>
+    ''' The screens' messages, looked up by the class that shows them and its slot. No message table
+    ''' is in the tree, so each message is a placeholder made from the class's name and the slot.
+    ''' </summary>
+    Friend NotInheritable Class Language
+        Public Shared Function getMessage(ByVal pstrClass As String, ByVal pintSlot As Integer) As String
+            Return pstrClass & pintSlot
+        End Function
+    End Class
 
     Friend Shared Sub onResponseReturned(ByVal pstrResponse As String)
     End Sub

@@ -87,6 +87,48 @@ Public Class settingsTests
         Return CType(pobjForm.GetType().GetField(pstrName, lintAll).GetValue(pobjForm), T)
     End Function
 
+    ''' <summary>
+    ''' Sends a request to the server in the logged-in user's session through the program's own
+    ''' request routine (whose last two slots carry the session's key), as the administration does.
+    ''' </summary>
+    Private Shared Function Post(ByVal pstrServlet As String, ByVal ParamArray pstrFields() As String) As String
+        Dim lstrNames As New List(Of String), lstrValues As New List(Of String)
+        For lintIndex As Integer = 0 To pstrFields.Length - 1 Step 2
+            lstrNames.Add(pstrFields(lintIndex))
+            lstrValues.Add(pstrFields(lintIndex + 1))
+        Next
+        Return GetDataFromServer(pstrServlet, lstrNames.Concat({"", ""}).ToArray(), lstrValues.Concat({"", ""}).ToArray())
+    End Function
+
+    ' The deposit list (the ribbon's user deposit, open as the setting of the deposit screens is on)
+    ' lists from the server the deposit that the administration added for the account asked for.
+    <Fact>
+    Public Sub TheDepositListListsTheAccountsDepositFromTheServer()
+        Dim lobjRows As New List(Of String)
+        Using New ProgramRun.StandInSetup()
+            Dim lobjPlayer As New Player()
+            lobjPlayer.Step("the deposit added for DEMO", Function(m) Post(Constants.UserDepositBean.SERVLET_NAME_USERDEPOSIT_ADD, Constants.UserDepositBean.f_UsBackOfficeId, "DEMO",
+                                                                         Constants.UserDepositBean.f_Deposit, "250000").StartsWith("0|"))
+            lobjPlayer.Step("the ribbon's user deposit", Menu("UserDepositToolStripMenuItem_Click"))
+            lobjPlayer.Step("the deposit list, found for DEMO", Function(m)
+                                                                    Dim lfrmList As frmListUserDeposit = Open(Of frmListUserDeposit)()
+                                                                    If lfrmList Is Nothing Then Return False
+                                                                    lfrmList.BackOfficeId = "DEMO"
+                                                                    lfrmList.btnFind.PerformClick()
+                                                                    Return True
+                                                                End Function)
+            lobjPlayer.Step("the deposit's row in the list", Function(m)
+                                                                 Dim lfrmList As frmListUserDeposit = Open(Of frmListUserDeposit)()
+                                                                 For Each lobjItem As ListViewItem In lfrmList.ctlInheritedList.Items
+                                                                     lobjRows.Add(String.Join("|", lobjItem.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(c) c.Text)))
+                                                                 Next
+                                                                 Return lobjRows.Count > 0
+                                                             End Function)
+            lobjPlayer.Run()
+        End Using
+        Assert.True(lobjRows.Count = 1 AndAlso lobjRows(0).StartsWith("1|DEMO|") AndAlso lobjRows(0).EndsWith("|250000.00"), String.Join(" // ", lobjRows))
+    End Sub
+
     ' The EGR auction list asks the server for the auctions of its exchange and market when it
     ' opens, and shows the server's answer (the stand-in runs no auction).
     <Fact>

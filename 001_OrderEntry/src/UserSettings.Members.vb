@@ -23,8 +23,12 @@ Partial Public Class UserSettings
         Public ReadOnly KeytoOrdsettingTransactionCode As String = "KEYTOORDSETTINGTRANSACTIONCODE"
     End Class
 
-    ''' <summary>The order settings in memory, by their key.</summary>
-    Friend Shared hmOrderSettings As New Hashtable
+    ''' <summary>The order settings in memory, by their key: those the program reads at the login (gstrOrdSettings).</summary>
+    Friend Shared ReadOnly Property hmOrderSettings As Hashtable
+        Get
+            Return gstrOrdSettings
+        End Get
+    End Property
 
     ' The words of the statements the store builds: SELECT col FROM table WHERE col = 'key', UPDATE table SET col = 'value' WHERE col = 'key', INSERT INTO table (cols) VALUES (values).
     Friend Const OrderSettingsStartIndex As String = " WHERE "

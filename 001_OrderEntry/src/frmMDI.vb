@@ -32,7 +32,6 @@ Partial Public Class frmMDI
     Friend WithEvents tsslUserInfo As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents cmsTabMenu As Vs2010Renderers.Controls.Vs2010ContextMenu
     Friend WithEvents mnuNewWindow As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents pnlIndices As GUI.cmpPanel
     Friend WithEvents tlpIndices As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents lnkMoreIndices As System.Windows.Forms.LinkLabel
     Friend WithEvents pnlIndexInfo As System.Windows.Forms.Panel

@@ -6,10 +6,10 @@ Partial Public Class frmUserSettings
     Public Property IS_OpenedForMWColorSettings As Boolean
 
     ''' <summary>
-    ''' Runs on the form's Closing event. Checks run in stages, and a failing check leaves the
+    ''' Runs on the OK button. Checks run in stages, and a failing check leaves the
     ''' method early, but every setting assigned before that check keeps its new value.
     ''' </summary>
-    Private Sub btnOk_Click(sender As Object, e As EventArgs) Handles Me.Closing
+    Private Sub btnOk_Click(sender As Object, e As EventArgs) Handles butOK.Click
         Try
             IsSettingsSaved = True
 

@@ -80,7 +80,6 @@ Partial Public Class frmUserSettings
     Friend WithEvents chkHideExchangeIndices As New GUI.cmpCheckbox
     Friend WithEvents chkHideFunctionButton As New GUI.cmpCheckbox
     Friend WithEvents chkHideGlobalMarket As New GUI.cmpCheckbox
-    Friend WithEvents chkHideGridLinesInMBP As New GUI.cmpCheckbox
     Friend WithEvents chkHideStaticNotifications As New GUI.cmpCheckbox
     Friend WithEvents chkHideStatusBar As New GUI.cmpCheckbox
     Friend WithEvents chkHideSymbolCode As New GUI.cmpCheckbox
@@ -91,7 +90,6 @@ Partial Public Class frmUserSettings
     Friend WithEvents chkLot1000 As New GUI.cmpCheckbox
     Friend WithEvents chkLTPfromExchange As New GUI.cmpCheckbox
     Friend WithEvents chkMoveMW As New GUI.cmpCheckbox
-    Friend WithEvents chkMWSymbolColor As New GUI.cmpCheckbox
     Friend WithEvents chkNewTab As New GUI.cmpCheckbox
     Friend WithEvents chkNewWindowFocus As New GUI.cmpCheckbox
     Friend WithEvents chkOpenWatchListinNewTab As New GUI.cmpCheckbox
@@ -125,8 +123,6 @@ Partial Public Class frmUserSettings
     Friend WithEvents chkShowQuote As New GUI.cmpCheckbox
     Friend WithEvents chkShowSearchBoxInTradeConfirmation As New GUI.cmpCheckbox
     Friend WithEvents chkShowSubmittedGTTPopup As New GUI.cmpCheckbox
-    Friend WithEvents chkShowTicker As New GUI.cmpCheckbox
-    Friend WithEvents chkShowTitleBar As New GUI.cmpCheckbox
     Friend WithEvents chkShowTradeTickerInMarketWatch As New GUI.cmpCheckbox
     Friend WithEvents chkShowVolumeInShares As New GUI.cmpCheckbox
     Friend WithEvents chkShwODINQty As New GUI.cmpCheckbox
@@ -217,14 +213,12 @@ Partial Public Class frmUserSettings
     Friend WithEvents pnlColorAltMrktCaption As New GUI.cmpPanel
     Friend WithEvents pnlColorAltWatchlist As New GUI.cmpPanel
     Friend WithEvents pnlColorAreaCode As New GUI.cmpPanel
-    Friend WithEvents pnlColorBuy As New GUI.cmpPanel
     Friend WithEvents pnlColorCAPos As New GUI.cmpPanel
     Friend WithEvents pnlColorCircuit As New GUI.cmpPanel
     Friend WithEvents pnlColorMarginPlus As New GUI.cmpPanel
     Friend WithEvents pnlColorMrktCaption As New GUI.cmpPanel
     Friend WithEvents pnlColorSearchBar As New GUI.cmpPanel
     Friend WithEvents pnlColorSearchRslt As New GUI.cmpPanel
-    Friend WithEvents pnlColorSell As New GUI.cmpPanel
     Friend WithEvents pnlColorWatchlist As New GUI.cmpPanel
     Friend WithEvents pnlDefault As New GUI.cmpPanel
     Friend WithEvents pnlTickOn As New GUI.cmpPanel
@@ -264,7 +258,6 @@ Partial Public Class frmUserSettings
     Friend WithEvents txtMessageBoxFontSize As New GUI.cmpTextbox
     Friend WithEvents txtMinLotForEQ As New GUI.cmpTextbox
     Friend WithEvents txtNoOfPanels As New GUI.cmpTextbox
-    Friend WithEvents txtNoOfPnl As New GUI.cmpTextbox
     Friend WithEvents txtOrderValue As New GUI.cmpTextbox
     Friend WithEvents txtPriceBoardFont As New GUI.cmpTextbox
     Friend WithEvents txtPriceBoardSample As New GUI.cmpTextbox
@@ -282,6 +275,47 @@ Partial Public Class frmUserSettings
     Friend WithEvents txtUserMktTime As New GUI.cmpTextbox
     Friend WithEvents txtWindowFont As New GUI.cmpTextbox
     Friend WithEvents txtWindowSample As New GUI.cmpTextbox
+
+    ''' <summary>
+    ''' The settings that the load shows under one name and the save reads under another: the save's
+    ''' names are the load's controls (the market by price grid lines, the symbol colour of the
+    ''' market watch, the trade ticker and its panels and colours, the title bar).
+    ''' </summary>
+    Friend ReadOnly Property chkHideGridLinesInMBP As GUI.cmpCheckbox
+        Get
+            Return chkDestinationGridLinesHidden
+        End Get
+    End Property
+    Friend ReadOnly Property chkMWSymbolColor As GUI.cmpCheckbox
+        Get
+            Return chkShowColorForSymbolInMw
+        End Get
+    End Property
+    Friend ReadOnly Property chkShowTicker As GUI.cmpCheckbox
+        Get
+            Return chkShowTradeTickerInMarketWatch
+        End Get
+    End Property
+    Friend ReadOnly Property chkShowTitleBar As GUI.cmpCheckbox
+        Get
+            Return chkAlwaysOnTop
+        End Get
+    End Property
+    Friend ReadOnly Property pnlColorBuy As Control
+        Get
+            Return cmdBuyColor
+        End Get
+    End Property
+    Friend ReadOnly Property pnlColorSell As Control
+        Get
+            Return cmdSellColor
+        End Get
+    End Property
+    Friend ReadOnly Property txtNoOfPnl As GUI.cmpTextbox
+        Get
+            Return txtNoOfPanels
+        End Get
+    End Property
 
     ''' <summary>
     ''' The click of a colour button: the colour dialog opens on the button's colour, and the colour

@@ -18,6 +18,8 @@ Public Class settingsTests
     ''' </summary>
     Private Class Player
         Public ReadOnly Messages As New List(Of String)
+        ''' <summary>Takes a modal window that is the job's own (True), or leaves it to be read and closed (False).</summary>
+        Public Answer As Func(Of Form, Boolean) = Function(f) False
         Public Failure As String
         Private ReadOnly mobjSteps As New Queue(Of KeyValuePair(Of String, Func(Of frmMDI, Boolean)))
         Private ReadOnly mobjClock As New Stopwatch()
@@ -28,20 +30,28 @@ Public Class settingsTests
         End Sub
 
         Public Function Tick(ByVal pobjMain As frmMDI, ByVal pobjTexts As List(Of String)) As Boolean
-            Dim lobjModal As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.Modal)
-            If lobjModal IsNot Nothing Then
-                Messages.Add(String.Join(" ", ProgramRun.Texts(lobjModal)))
-                ProgramRun.Buttons(lobjModal).First().PerformClick()
-                Return False
-            End If
-            If mblnBusy Then Return False
-            If mobjSteps.Count = 0 Then Return True
-            If Not mobjClock.IsRunning Then mobjClock.Start()
-            If mobjClock.Elapsed.TotalSeconds > 90 Then
+            If mobjSteps.Count = 0 AndAlso Not mblnBusy Then Return True
+            If mobjClock.Elapsed.TotalSeconds > 90 AndAlso mobjSteps.Count > 0 Then
                 Failure = "waited 90 s for: " & mobjSteps.Peek().Key & "; messages: " & String.Join(" / ", Messages)
                 mobjSteps.Clear()
-                Return True
+                ' A modal window the step left open ends with it.
+                For Each lobjForm As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList()
+                    lobjForm.Close()
+                Next
+                Return False
             End If
+            Dim lobjModal As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Visible AndAlso f.Modal)
+            If lobjModal IsNot Nothing Then
+                If Not Answer(lobjModal) Then
+                    ' Mono's message box draws its text itself (its field msgbox_text), the program's own shows it in labels.
+                    Dim lobjText As Reflection.FieldInfo = lobjModal.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
+                    Messages.Add(String.Join(" ", {lobjModal.Text, If(lobjText Is Nothing, "", CStr(lobjText.GetValue(lobjModal)))}.Concat(ProgramRun.Texts(lobjModal))).Trim())
+                    ProgramRun.Buttons(lobjModal).First().PerformClick()
+                End If
+                Return False
+            End If
+            If mblnBusy OrElse mobjSteps.Count = 0 Then Return False
+            If Not mobjClock.IsRunning Then mobjClock.Start()
             mblnBusy = True
             pobjMain.BeginInvoke(New System.Action(
                 Sub()
@@ -62,6 +72,8 @@ Public Class settingsTests
 
         ''' <summary>Logs in as DEMO, plays the steps and fails the test with the step that did not come.</summary>
         Public Sub Run()
+            ' As in the program's own process, the user's settings database is the one this run's login opens.
+            If gobjSQLLiteUserScreenFieldsCon IsNot Nothing Then gobjSQLLiteUserScreenFieldsCon.Close()
             ProgramRun.LogIn("DEMO", "demo123", False, AddressOf Tick)
             Assert.True(Failure Is Nothing AndAlso mobjSteps.Count = 0, If(Failure, "the run ended before: " & If(mobjSteps.Count > 0, mobjSteps.Peek().Key, "")))
         End Sub
@@ -99,6 +111,58 @@ Public Class settingsTests
         Next
         Return GetDataFromServer(pstrServlet, lstrNames.Concat({"", ""}).ToArray(), lstrValues.Concat({"", ""}).ToArray())
     End Function
+
+    ' The user settings (the ribbon's settings) show the user's settings; a save with the maximum
+    ' order quantity left empty is caught by the window; a save of the change (the concise market
+    ' by price, the option calculator's interest rate) sets what the program reads, keeps it in the
+    ' user's settings database, and the window shows it when it opens again.
+    <Fact>
+    Public Sub AUserSettingIsSavedAndReadBack()
+        Dim lobjShown As New List(Of Boolean)
+        Dim lintStage As Integer = 0
+        Using New ProgramRun.StandInSetup()
+            Dim lobjPlayer As New Player()
+            lobjPlayer.Answer = Function(f)
+                                    Dim lfrmSettings As frmUserSettings = TryCast(f, frmUserSettings)
+                                    If lfrmSettings Is Nothing Then Return False
+                                    If lintStage = 0 Then
+                                        lobjShown.Add(lfrmSettings.chkShowConciseMbp.Checked)
+                                        lfrmSettings.chkShowConciseMbp.Checked = Not lobjShown(0)
+                                        lfrmSettings.txtInterestRate.Text = "7"
+                                        lfrmSettings.txtDividendRate.Text = "1"
+                                        lfrmSettings.txtOrderValue.Text = "100000"
+                                        lintStage = 1
+                                        lfrmSettings.BeginInvoke(New System.Action(AddressOf lfrmSettings.butOK.PerformClick))
+                                    ElseIf lintStage = 1 AndAlso lobjPlayer.Messages.Count = 1 Then
+                                        lobjShown.Add(frmMarketByPrice.ShowConciseMBP)
+                                        lfrmSettings.txtmaxqty.Text = "10000"
+                                        lintStage = 2
+                                        lfrmSettings.BeginInvoke(New System.Action(AddressOf lfrmSettings.butOK.PerformClick))
+                                    ElseIf lintStage = 3 Then
+                                        lobjShown.Add(lfrmSettings.chkShowConciseMbp.Checked)
+                                        lintStage = 4
+                                        lfrmSettings.BeginInvoke(New System.Action(AddressOf lfrmSettings.butCancel.PerformClick))
+                                    End If
+                                    Return True
+                                End Function
+            lobjPlayer.Step("the user settings, saved and closed", Menu("mntUserSettings_Click"))
+            Dim lstrKept As String = Nothing
+            lobjPlayer.Step("the user settings again", Function(m)
+                                                           lstrKept = UserSettings.GetValueFromKey(gobjSQLLiteUserScreenFieldsCon, UserSettings.MBPConcise, "")
+                                                           lintStage = 3
+                                                           Return Menu("mntUserSettings_Click")(m)
+                                                       End Function)
+            lobjPlayer.Run()
+            ' Shown, not saved while the maximum quantity was empty, shown as saved when opened again.
+            Assert.Equal({False, False, True}, lobjShown.ToArray())
+            Assert.StartsWith(frmUserSettings.MSG_CSTM, lobjPlayer.Messages(0))
+            Assert.Contains("Enter a value.", lobjPlayer.Messages(0))
+            Assert.Equal(frmUserSettings.MSG_CSTM & " " & frmUserSettings.AppMsg_Settings, lobjPlayer.Messages.Last())
+            Assert.True(frmMarketByPrice.ShowConciseMBP)
+            Assert.Equal(7, gintIntrestRate)
+            Assert.True(CBool(lstrKept))
+        End Using
+    End Sub
 
     ' The deposit list (the ribbon's user deposit, open as the setting of the deposit screens is on)
     ' lists from the server the deposit that the administration added for the account asked for.
@@ -166,7 +230,9 @@ Public Class settingsTests
                                                                 End Function)
             lobjPlayer.Step("the server's answer", Function(m) lobjPlayer.Messages.Count > 1)
             lobjPlayer.Run()
-            Assert.Equal({frmModifyAuction.NO_SUBUSER, "No auction 0 runs on the exchange"}, lobjPlayer.Messages.Select(Function(t) t.Trim()).ToArray())
+            Assert.Equal(2, lobjPlayer.Messages.Count)
+            Assert.EndsWith(frmModifyAuction.NO_SUBUSER, lobjPlayer.Messages(0))
+            Assert.EndsWith("No auction 0 runs on the exchange", lobjPlayer.Messages(1))
         End Using
     End Sub
 

@@ -4,7 +4,7 @@ Imports System.Windows.Forms
 Imports Xunit
 
 ''' <summary>
-''' The user settings, auction, payment and deposit and MTM jobs of the main window, each started as
+''' The user settings, auction and deposit jobs of the main window, each started as
 ''' the ribbon starts it (the handler that InitializeMenu wires) in the logged-in program, against
 ''' the stand-in trading server.
 ''' </summary>
@@ -89,14 +89,6 @@ Public Class settingsTests
 
     Private Shared Function Open(Of T As Form)() As T
         Return Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
-    End Function
-
-    ''' <summary>A control of a window by its name (a field, or the property of a WithEvents field).</summary>
-    Private Shared Function Field(Of T)(ByVal pobjForm As Object, ByVal pstrName As String) As T
-        Const lintAll As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
-        Dim lobjProperty As PropertyInfo = pobjForm.GetType().GetProperty(pstrName, lintAll)
-        If lobjProperty IsNot Nothing Then Return CType(lobjProperty.GetValue(pobjForm), T)
-        Return CType(pobjForm.GetType().GetField(pstrName, lintAll).GetValue(pobjForm), T)
     End Function
 
     ''' <summary>

@@ -264,12 +264,6 @@ Partial Public Class frmMDI
             Return PnlIndici
         End Get
     End Property
-    ''' <summary>The indices panel, whose font and height the indices settings set.</summary>
-    Friend ReadOnly Property pnlIndices As Panel
-        Get
-            Return PnlIndicesControl
-        End Get
-    End Property
     ''' <summary>The status-bar bar of the masters download.</summary>
     Private ReadOnly Property ToolStripMastersDownloadStatus As ToolStripProgressBar
         Get

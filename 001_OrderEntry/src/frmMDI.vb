@@ -32,6 +32,12 @@ Partial Public Class frmMDI
     Friend WithEvents tsslUserInfo As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents cmsTabMenu As Vs2010Renderers.Controls.Vs2010ContextMenu
     Friend WithEvents mnuNewWindow As System.Windows.Forms.ToolStripMenuItem
+    ''' <summary>The indices panel, whose font and height the indices settings set: the designer's.</summary>
+    Friend ReadOnly Property pnlIndices As Panel
+        Get
+            Return PnlIndicesControl
+        End Get
+    End Property
     Friend WithEvents tlpIndices As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents lnkMoreIndices As System.Windows.Forms.LinkLabel
     Friend WithEvents pnlIndexInfo As System.Windows.Forms.Panel

@@ -1,0 +1,231 @@
+Imports System.Diagnostics
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports Xunit
+
+''' <summary>
+''' The user settings, auction and deposit jobs of the main window, each started as
+''' the ribbon starts it (the handler that InitializeMenu wires) in the logged-in program, against
+''' the stand-in trading server.
+''' </summary>
+Public Class settingsTests
+
+    ''' <summary>
+    ''' Plays the user's steps, each named by what it waits for and tried on the program's thread
+    ''' (outside the timer's tick) until it returns True; a step that waits longer than 90 seconds
+    ''' ends the run and is named in Failure. A message that opens meanwhile is read (its texts go to
+    ''' Messages) and answered with its first button.
+    ''' </summary>
+    Private Class Player
+        Public ReadOnly Messages As New List(Of String)
+        ''' <summary>Takes a modal window that is the job's own (True), or leaves it to be read and closed (False).</summary>
+        Public Answer As Func(Of Form, Boolean) = Function(f) False
+        Public Failure As String
+        Private ReadOnly mobjSteps As New Queue(Of KeyValuePair(Of String, Func(Of frmMDI, Boolean)))
+        Private ReadOnly mobjClock As New Stopwatch()
+        Private mblnBusy As Boolean
+
+        Public Sub [Step](ByVal pstrWaitsFor As String, ByVal pobjStep As Func(Of frmMDI, Boolean))
+            mobjSteps.Enqueue(New KeyValuePair(Of String, Func(Of frmMDI, Boolean))(pstrWaitsFor, pobjStep))
+        End Sub
+
+        Public Function Tick(ByVal pobjMain As frmMDI, ByVal pobjTexts As List(Of String)) As Boolean
+            If mobjSteps.Count = 0 AndAlso Not mblnBusy Then Return True
+            If mobjClock.Elapsed.TotalSeconds > 90 AndAlso mobjSteps.Count > 0 Then
+                Failure = "waited 90 s for: " & mobjSteps.Peek().Key & "; messages: " & String.Join(" / ", Messages)
+                mobjSteps.Clear()
+                ' A modal window the step left open ends with it.
+                For Each lobjForm As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList()
+                    lobjForm.Close()
+                Next
+                Return False
+            End If
+            Dim lobjModal As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Visible AndAlso f.Modal)
+            If lobjModal IsNot Nothing Then
+                If Not Answer(lobjModal) Then
+                    ' Mono's message box draws its text itself (its field msgbox_text), the program's own shows it in labels.
+                    Dim lobjText As Reflection.FieldInfo = lobjModal.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
+                    Messages.Add(String.Join(" ", {lobjModal.Text, If(lobjText Is Nothing, "", CStr(lobjText.GetValue(lobjModal)))}.Concat(ProgramRun.Texts(lobjModal))).Trim())
+                    ProgramRun.Buttons(lobjModal).First().PerformClick()
+                End If
+                Return False
+            End If
+            If mblnBusy OrElse mobjSteps.Count = 0 Then Return False
+            If Not mobjClock.IsRunning Then mobjClock.Start()
+            mblnBusy = True
+            pobjMain.BeginInvoke(New System.Action(
+                Sub()
+                    Try
+                        If mobjSteps.Peek().Value(pobjMain) Then
+                            mobjSteps.Dequeue()
+                            mobjClock.Reset()
+                        End If
+                    Catch ex As Exception
+                        Failure = mobjSteps.Peek().Key & ": " & ex.ToString()
+                        mobjSteps.Clear()
+                    Finally
+                        mblnBusy = False
+                    End Try
+                End Sub))
+            Return False
+        End Function
+
+        ''' <summary>Logs in as DEMO, plays the steps and fails the test with the step that did not come.</summary>
+        Public Sub Run()
+            ' As in the program's own process, the user's settings database is the one this run's login opens.
+            If gobjSQLLiteUserScreenFieldsCon IsNot Nothing Then gobjSQLLiteUserScreenFieldsCon.Close()
+            ProgramRun.LogIn("DEMO", "demo123", False, AddressOf Tick)
+            Assert.True(Failure Is Nothing AndAlso mobjSteps.Count = 0, If(Failure, "the run ended before: " & If(mobjSteps.Count > 0, mobjSteps.Peek().Key, "")))
+        End Sub
+    End Class
+
+    ''' <summary>Calls a handler of the main window by name, as the ribbon's event calls it.</summary>
+    Private Shared Function Menu(ByVal pstrHandler As String) As Func(Of frmMDI, Boolean)
+        Return Function(pobjMain)
+                   GetType(frmMDI).GetMethod(pstrHandler, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic, Nothing, Type.EmptyTypes, Nothing).Invoke(pobjMain, Nothing)
+                   Return True
+               End Function
+    End Function
+
+    Private Shared Function Open(Of T As Form)() As T
+        Return Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
+    End Function
+
+    ''' <summary>
+    ''' Sends a request to the server in the logged-in user's session through the program's own
+    ''' request routine (whose last two slots carry the session's key), as the administration does.
+    ''' </summary>
+    Private Shared Function Post(ByVal pstrServlet As String, ByVal ParamArray pstrFields() As String) As String
+        Dim lstrNames As New List(Of String), lstrValues As New List(Of String)
+        For lintIndex As Integer = 0 To pstrFields.Length - 1 Step 2
+            lstrNames.Add(pstrFields(lintIndex))
+            lstrValues.Add(pstrFields(lintIndex + 1))
+        Next
+        Return GetDataFromServer(pstrServlet, lstrNames.Concat({"", ""}).ToArray(), lstrValues.Concat({"", ""}).ToArray())
+    End Function
+
+    ' The user settings (the ribbon's settings) show the user's settings; a save with the maximum
+    ' order quantity left empty is caught by the window; a save of the change (the concise market
+    ' by price, the option calculator's interest rate) sets what the program reads, keeps it in the
+    ' user's settings database, and the window shows it when it opens again.
+    <Fact>
+    Public Sub AUserSettingIsSavedAndReadBack()
+        Dim lobjShown As New List(Of Boolean)
+        Dim lintStage As Integer = 0
+        Using New ProgramRun.StandInSetup()
+            Dim lobjPlayer As New Player()
+            lobjPlayer.Answer = Function(f)
+                                    Dim lfrmSettings As frmUserSettings = TryCast(f, frmUserSettings)
+                                    If lfrmSettings Is Nothing Then Return False
+                                    If lintStage = 0 Then
+                                        lobjShown.Add(lfrmSettings.chkShowConciseMbp.Checked)
+                                        lfrmSettings.chkShowConciseMbp.Checked = Not lobjShown(0)
+                                        lfrmSettings.txtInterestRate.Text = "7"
+                                        lfrmSettings.txtDividendRate.Text = "1"
+                                        lfrmSettings.txtOrderValue.Text = "100000"
+                                        lintStage = 1
+                                        lfrmSettings.BeginInvoke(New System.Action(AddressOf lfrmSettings.butOK.PerformClick))
+                                    ElseIf lintStage = 1 AndAlso lobjPlayer.Messages.Count = 1 Then
+                                        lobjShown.Add(frmMarketByPrice.ShowConciseMBP)
+                                        lfrmSettings.txtmaxqty.Text = "10000"
+                                        lintStage = 2
+                                        lfrmSettings.BeginInvoke(New System.Action(AddressOf lfrmSettings.butOK.PerformClick))
+                                    ElseIf lintStage = 3 Then
+                                        lobjShown.Add(lfrmSettings.chkShowConciseMbp.Checked)
+                                        lintStage = 4
+                                        lfrmSettings.BeginInvoke(New System.Action(AddressOf lfrmSettings.butCancel.PerformClick))
+                                    End If
+                                    Return True
+                                End Function
+            lobjPlayer.Step("the user settings, saved and closed", Menu("mntUserSettings_Click"))
+            Dim lstrKept As String = Nothing
+            lobjPlayer.Step("the user settings again", Function(m)
+                                                           lstrKept = UserSettings.GetValueFromKey(gobjSQLLiteUserScreenFieldsCon, UserSettings.MBPConcise, "")
+                                                           lintStage = 3
+                                                           Return Menu("mntUserSettings_Click")(m)
+                                                       End Function)
+            lobjPlayer.Run()
+            ' Shown, not saved while the maximum quantity was empty, shown as saved when opened again.
+            Assert.Equal({False, False, True}, lobjShown.ToArray())
+            Assert.StartsWith(frmUserSettings.MSG_CSTM, lobjPlayer.Messages(0))
+            Assert.Contains("Enter a value.", lobjPlayer.Messages(0))
+            Assert.Equal(frmUserSettings.MSG_CSTM & " " & frmUserSettings.AppMsg_Settings, lobjPlayer.Messages.Last())
+            Assert.True(frmMarketByPrice.ShowConciseMBP)
+            Assert.Equal(7, gintIntrestRate)
+            Assert.True(CBool(lstrKept))
+        End Using
+    End Sub
+
+    ' The deposit list (the ribbon's user deposit, open as the setting of the deposit screens is on)
+    ' lists from the server the deposit that the administration added for the account asked for.
+    <Fact>
+    Public Sub TheDepositListListsTheAccountsDepositFromTheServer()
+        Dim lobjRows As New List(Of String)
+        Using New ProgramRun.StandInSetup()
+            Dim lobjPlayer As New Player()
+            lobjPlayer.Step("the deposit added for DEMO", Function(m) Post(Constants.UserDepositBean.SERVLET_NAME_USERDEPOSIT_ADD, Constants.UserDepositBean.f_UsBackOfficeId, "DEMO",
+                                                                         Constants.UserDepositBean.f_Deposit, "250000").StartsWith("0|"))
+            lobjPlayer.Step("the ribbon's user deposit", Menu("UserDepositToolStripMenuItem_Click"))
+            lobjPlayer.Step("the deposit list, found for DEMO", Function(m)
+                                                                    Dim lfrmList As frmListUserDeposit = Open(Of frmListUserDeposit)()
+                                                                    If lfrmList Is Nothing Then Return False
+                                                                    lfrmList.BackOfficeId = "DEMO"
+                                                                    lfrmList.btnFind.PerformClick()
+                                                                    Return True
+                                                                End Function)
+            lobjPlayer.Step("the deposit's row in the list", Function(m)
+                                                                 Dim lfrmList As frmListUserDeposit = Open(Of frmListUserDeposit)()
+                                                                 For Each lobjItem As ListViewItem In lfrmList.ctlInheritedList.Items
+                                                                     lobjRows.Add(String.Join("|", lobjItem.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(c) c.Text)))
+                                                                 Next
+                                                                 Return lobjRows.Count > 0
+                                                             End Function)
+            lobjPlayer.Run()
+        End Using
+        Assert.True(lobjRows.Count = 1 AndAlso lobjRows(0).StartsWith("1|DEMO|") AndAlso lobjRows(0).EndsWith("|250000.00"), String.Join(" // ", lobjRows))
+    End Sub
+
+    ' The EGR auction list asks the server for the auctions of its exchange and market when it
+    ' opens, and shows the server's answer (the stand-in runs no auction).
+    <Fact>
+    Public Sub TheAuctionListShowsTheServersAnswerForItsExchangeAndMarket()
+        Using New ProgramRun.StandInSetup()
+            Dim lobjPlayer As New Player()
+            lobjPlayer.Step("the ribbon's EGR auctions", Menu("EGROrderMatching_Click"))
+            lobjPlayer.Step("the server's answer over the auction list", Function(m) Open(Of frmListBSEEGRAuction)() IsNot Nothing AndAlso lobjPlayer.Messages.Count > 0)
+            lobjPlayer.Run()
+            Assert.Contains(lobjPlayer.Messages, Function(t) t.Contains("No auction runs on exchange " & Constants.General.EX_ZALVITRO_VALUE & ", market " & Constants.General.MKT_EGR_VALUE))
+        End Using
+    End Sub
+
+    ' The auction order window sends the offer typed (account, quantity, price) for its auction and
+    ' shows the server's answer; an empty account is caught by the window before anything is sent.
+    <Fact>
+    Public Sub TheAuctionOrderWindowSendsTheOfferAndCatchesAnEmptyAccount()
+        Using New ProgramRun.StandInSetup()
+            Dim lobjPlayer As New Player()
+            lobjPlayer.Step("the ribbon's NSE auctions", Menu("NSEOrderMatching_Click"))
+            lobjPlayer.Step("the auction order window, saved with no account", Function(m)
+                                                                                       Dim lfrmAuction As frmModifyAuction = Open(Of frmModifyAuction)()
+                                                                                       If lfrmAuction Is Nothing Then Return False
+                                                                                       lfrmAuction.txtQtyDisplay.Text = "5"
+                                                                                       lfrmAuction.txtPriceDisplay.Text = "101"
+                                                                                       lfrmAuction.btnSave.PerformClick()
+                                                                                       Return True
+                                                                                   End Function)
+            lobjPlayer.Step("the window's message on the empty account", Function(m) lobjPlayer.Messages.Count > 0)
+            lobjPlayer.Step("the offer saved with the account", Function(m)
+                                                                    Dim lfrmAuction As frmModifyAuction = Open(Of frmModifyAuction)()
+                                                                    lfrmAuction.ctlBackOfficeId.SetTxtBackOfficeId = "DEMO"
+                                                                    lfrmAuction.btnSave.PerformClick()
+                                                                    Return True
+                                                                End Function)
+            lobjPlayer.Step("the server's answer", Function(m) lobjPlayer.Messages.Count > 1)
+            lobjPlayer.Run()
+            Assert.Equal(2, lobjPlayer.Messages.Count)
+            Assert.EndsWith(frmModifyAuction.NO_SUBUSER, lobjPlayer.Messages(0))
+            Assert.EndsWith("No auction 0 runs on the exchange", lobjPlayer.Messages(1))
+        End Using
+    End Sub
+
+End Class

@@ -51,7 +51,7 @@ for dll in sorted(glob.glob('tests/*.Tests/bin/Debug/net48/*.Tests.dll')):
         if kind == 'testStarting':
             current = m.get('testName')
         if kind == 'testFailed':
-            print('  [FAIL] %s\n    %s' % (current, ' '.join(m.get('messages') or [])[:2000]))
+            print('  [FAIL] %s\n    %s' % (current, (m.get('errorMessages') or '')[:2000]))
             st = m.get('stackTraces') or ''
             st = '\n'.join(st) if isinstance(st, list) else st
             print('    ' + st[:3000].replace('\n', '\n    '))

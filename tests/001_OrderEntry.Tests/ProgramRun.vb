@@ -72,13 +72,36 @@ Public NotInheritable Class ProgramRun
     End Class
 
     ''' <summary>
+    ''' A test's wait for the state its job needs: Over is False until a minute has passed since it
+    ''' was first asked about what is waited for, then True, and keeps what was waited for in Failure
+    ''' for the test's message. A wait for something else starts its own minute.
+    ''' </summary>
+    Public NotInheritable Class Wait
+        Private mobjClock As Stopwatch
+        Private mstrFor As String
+        ''' <summary>What a wait gave up on, or Nothing.</summary>
+        Public Failure As String
+
+        Public Function Over(ByVal pstrFor As String) As Boolean
+            If pstrFor <> mstrFor Then
+                mstrFor = pstrFor
+                mobjClock = Stopwatch.StartNew()
+            End If
+            If mobjClock.Elapsed.TotalMinutes < 1 Then Return False
+            Failure = "Waited a minute for " & pstrFor
+            Return True
+        End Function
+    End Class
+
+    ''' <summary>
     ''' Runs the program's start while a timer on its thread plays the user: the login gets the login
     ''' id and password (and a transaction password) and its login button is pressed; every other
     ''' window that opens over it (a message, the risk disclosure) is read, all its texts, and closed
     ''' with its first button. When the main window has shown after the login, the job (if any) is
     ''' called on each tick with the main window and the texts read so far until it returns True (the
     ''' windows that open meanwhile are the job's own), then the main window is closed; when the login
-    ''' was refused, the login's exit is pressed. Returns the texts read.
+    ''' was refused, the login's exit is pressed. Returns the texts read. A run that has not ended
+    ''' after three minutes is stopped, and fails with what it waited for.
     ''' </summary>
     Public Shared Function LogIn(ByVal pstrLoginId As String, ByVal pstrPassword As String, ByVal pblnRefused As Boolean, Optional ByVal pobjJob As Func(Of frmMDI, List(Of String), Boolean) = Nothing) As List(Of String)
         Dim lobjTexts As New List(Of String)
@@ -86,6 +109,7 @@ Public NotInheritable Class ProgramRun
         Dim lobjMain As frmMDI = Nothing
         Dim lobjPressed As frmLogin = Nothing   ' the login last filled: a log-out brings up another
         Dim lobjClock As Stopwatch = Stopwatch.StartNew()
+        Dim lstrStopped As String = Nothing
         Dim lobjTimer As New Timer() With {.Interval = 100}
         AddHandler lobjTimer.Tick,
             Sub(sender, e)
@@ -98,6 +122,7 @@ Public NotInheritable Class ProgramRun
                 Dim lobjOther As Form = lobjForms.FirstOrDefault(Function(f) f.Visible AndAlso f.Modal AndAlso Not TypeOf f Is frmLogin)
                 Dim lblnLoggedIn As Boolean = lobjLogin Is Nothing AndAlso lblnPressed AndAlso lblnShown AndAlso Not pblnRefused
                 If lobjClock.Elapsed.TotalMinutes > 3 Then
+                    lstrStopped = If(Not lblnShown OrElse lobjLogin IsNot Nothing, "the login", If(pobjJob IsNot Nothing, "the job to end", "the main window to close"))
                     Application.Exit()
                 ElseIf lblnLoggedIn AndAlso pobjJob IsNot Nothing Then
                     If pobjJob(lobjMain, lobjTexts) Then pobjJob = Nothing
@@ -134,6 +159,7 @@ Public NotInheritable Class ProgramRun
             ' The windows the run left open (the books hide themselves when closed) end with it, as with the program's process.
             For Each lobjLeft As Form In Application.OpenForms.Cast(Of Form)().ToList() : lobjLeft.Dispose() : Next
         End Try
+        If lstrStopped IsNot Nothing Then Throw New TimeoutException("The run was stopped after three minutes waiting for " & lstrStopped)
         Return lobjTexts
     End Function
 

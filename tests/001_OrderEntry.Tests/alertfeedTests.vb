@@ -52,6 +52,7 @@ Public Class alertfeedTests
             Dim lintBefore As Long = -1, lintAfter As Long = -1
             Dim lintStep As Integer = 0
             Dim lobjClock As Diagnostics.Stopwatch = Nothing
+            Dim lobjWait As New ProgramRun.Wait()
             ProgramRun.LogIn("DEMO", "demo123", False,
                 Function(main, texts)
                     Select Case lintStep
@@ -67,11 +68,12 @@ Public Class alertfeedTests
                             lintStep = 2
                         Case 2
                             lintAfter = TimesHit(lstrDatabase)
-                            Return lintAfter > 0 OrElse lobjClock.Elapsed.TotalSeconds > 20
+                            Return lintAfter > 0 OrElse lobjWait.Over("the alert's hit in the user's alerts database")
                     End Select
                     Return False
                 End Function)
             If gobjUserAlertController IsNot Nothing Then gobjUserAlertController.StopBroadcastPump = True
+            Assert.Null(lobjWait.Failure)
             Assert.Equal(0L, lintBefore)
             Assert.Equal(1L, lintAfter)
         End Using

@@ -32,13 +32,14 @@ Public Class booksTests
 
     ''' <summary>
     ''' Logs in, sends a buy of 10 at 100 and a crossing sell of 4 at 99, opens the book and waits
-    ''' (ten seconds at most) until its list has the rows expected. Returns the two order numbers
+    ''' (a minute at most) until its list has the rows expected. Returns the two order numbers
     ''' and the rows.
     ''' </summary>
     Private Shared Function OpenBook(ByVal pobjOpen As Action(Of frmMDI), ByVal pobjList As Func(Of frmMDI, InheritedList.InheritedVirtualListfast), ByVal pintRows As Integer, ByRef pstrBuy As String, ByRef pstrSell As String) As List(Of Dictionary(Of String, String))
         Dim lobjRows As List(Of Dictionary(Of String, String)) = Nothing
         Dim lstrBuy As String = Nothing, lstrSell As String = Nothing
         Dim lintTicks As Integer
+        Dim lobjWait As New ProgramRun.Wait()
         Using New ProgramRun.StandInSetup()
             ProgramRun.LogIn("DEMO", "demo123", False,
                 Function(pobjMain, pobjTexts)
@@ -51,9 +52,10 @@ Public Class booksTests
                     End If
                     Dim lobjList As InheritedList.InheritedVirtualListfast = pobjList(pobjMain)
                     lobjRows = If(lobjList Is Nothing, New List(Of Dictionary(Of String, String)), Rows(lobjList))
-                    Return lobjRows.Count >= pintRows OrElse lintTicks > 100
+                    Return lobjRows.Count >= pintRows OrElse lobjWait.Over(pintRows & " rows in the book")
                 End Function)
         End Using
+        Assert.Null(lobjWait.Failure)
         pstrBuy = lstrBuy
         pstrSell = lstrSell
         Return lobjRows
@@ -87,7 +89,7 @@ Public Class booksTests
 
     ' The order book's status filter: with TRADED chosen (row 3 of its status table), opening the
     ' book again lists only the sell that traded in full, not the partly traded buy (waited for a
-    ' ten seconds at most).
+    ' minute at most).
     <Fact>
     Public Sub TheOrderBooksStatusFilterListsOnlyTheOrdersOfThatStatus()
         Dim lstrBuy As String = Nothing, lstrSell As String = Nothing

@@ -55,28 +55,30 @@ Public Class infoTests
             Trade(lobjSetup.Port, "501", 30, "100", "95")
             Trade(lobjSetup.Port, "502", 20, "100", "103")
             Dim lobjRows As New List(Of String)
-            Dim lintTicks As Integer
+            Dim lblnOpened, lblnFound As Boolean
+            Dim lobjWait As New ProgramRun.Wait()
             ProgramRun.LogIn("DEMO", "demo123", False,
                 Function(pobjMain, pobjTexts)
-                    lintTicks += 1
-                    If lintTicks = 1 Then Menu(pobjMain, pstrHandler)
+                    If Not lblnOpened Then Menu(pobjMain, pstrHandler) : lblnOpened = True
                     Dim lobjForm As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType() Is pobjWindow)
-                    If lobjForm Is Nothing Then Return lintTicks > 50
+                    If lobjForm Is Nothing Then Return lobjWait.Over("the window " & pobjWindow.Name)
                     Dim lobjList As InheritedList.InheritedVirtualListfast = Control(Of InheritedList.InheritedVirtualListfast)(lobjForm, "ctlInheritedList")
-                    If lintTicks = 2 Then
+                    If Not lblnFound Then
+                        lblnFound = True
                         Dim lobjExchange As ComboBox = Control(Of ComboBox)(lobjForm, "cboExchange"), lobjMarket As ComboBox = Control(Of ComboBox)(lobjForm, "cboMarket")
                         lobjExchange.SelectedIndex = lobjExchange.FindStringExact(Constants.General.EX_NSE)
                         lobjMarket.SelectedIndex = lobjMarket.FindStringExact(Constants.General.MKT_EQUITY)
                         Control(Of Button)(lobjForm, "btnFind").PerformClick()
                         Return False
                     End If
-                    If lobjList.GetItemCountNew() = 0 AndAlso lintTicks < 50 Then Return False
+                    If lobjList.GetItemCountNew() = 0 AndAlso Not lobjWait.Over("the rows that Find lists in " & pobjWindow.Name) Then Return False
                     Dim lintToken As Integer = lobjList.GetColumnIndex("TOKEN"), lintValue As Integer = lobjList.GetColumnIndex(pstrColumn)
                     For lintRow As Integer = 0 To lobjList.GetItemCountNew() - 1
                         lobjRows.Add(lobjList.GetItemAtNew(lintRow, lintToken) & " " & lobjList.GetItemAtNew(lintRow, lintValue))
                     Next
                     Return True
                 End Function)
+            Assert.Null(lobjWait.Failure)
             Assert.Equal(pstrExpected, String.Join("|", lobjRows))
         End Using
     End Sub

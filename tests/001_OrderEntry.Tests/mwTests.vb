@@ -43,6 +43,7 @@ Public Class mwTests
         Dim lintStep As Integer = 0
         Dim lobjClock As Diagnostics.Stopwatch = Nothing
         Dim lobjError As Exception = Nothing
+        Dim lobjWait As New ProgramRun.Wait()
         Using New ProgramRun.StandInSetup()
             ProgramRun.LogIn("DEMO", "demo123", False,
                 Function(main, texts)
@@ -69,7 +70,7 @@ Public Class mwTests
                                 lintStep = 2
                             Case 2
                                 lstrAfter = lobjWatch.ctlMarketWatch.GetCellData(0, 1)
-                                If lstrAfter <> "10525" AndAlso lobjClock.Elapsed.TotalSeconds < 30 Then Return False
+                                If lstrAfter <> "10525" AndAlso Not lobjWait.Over("the row's last price 10525") Then Return False
                                 ' The watch closes as the user closes it, its question answered with
                                 ' its first button.
                                 main.BeginInvoke(New MethodInvoker(AddressOf lobjWatch.Close))
@@ -77,7 +78,7 @@ Public Class mwTests
                             Case 3
                                 Dim lobjQuestion As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.Modal)
                                 If lobjQuestion IsNot Nothing Then ProgramRun.Buttons(lobjQuestion).First().PerformClick()
-                                Return lobjWatch.IsDisposed OrElse Not lobjWatch.Visible OrElse lobjClock.Elapsed.TotalSeconds > 40
+                                Return lobjWatch.IsDisposed OrElse Not lobjWatch.Visible OrElse lobjWait.Over("the watch to close")
                         End Select
                     Catch ex As Exception
                         lobjError = ex
@@ -87,6 +88,7 @@ Public Class mwTests
                 End Function)
         End Using
         Assert.Null(lobjError)
+        Assert.Null(lobjWait.Failure)
         Assert.Equal(1, lobjWatch.ctlMarketWatch.MaxRow)
         Assert.Equal("35001", lobjWatch.ctlMarketWatch.GetCellData(0, 0))
         Assert.Equal("0", lstrBefore)

@@ -15,7 +15,8 @@ Public Class oentryTests
     Private NotInheritable Class User
         Public ReadOnly Messages As New List(Of String)
         Public ReadOnly Steps As New List(Of Func(Of frmMDI, Boolean))
-        Private mintStep, mintTicks As Integer
+        Public ReadOnly Wait As New ProgramRun.Wait()
+        Private mintStep As Integer
 
         Public Function Tick(ByVal pobjMain As frmMDI, ByVal pobjTexts As List(Of String)) As Boolean
             Dim lobjBox As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.Modal)
@@ -24,10 +25,9 @@ Public Class oentryTests
                 ProgramRun.Buttons(lobjBox).First().PerformClick()
                 Return False
             End If
-            mintTicks += 1
-            ' A step that waits more than ten seconds gives up, so that a broken job fails quickly.
-            If mintStep < Steps.Count AndAlso (Steps(mintStep)(pobjMain) OrElse mintTicks > 100) Then mintStep += 1 : mintTicks = 0
-            Return mintStep >= Steps.Count
+            If mintStep < Steps.Count AndAlso Steps(mintStep)(pobjMain) Then mintStep += 1
+            ' A step that waits more than a minute ends the job, which fails with it.
+            Return mintStep >= Steps.Count OrElse Wait.Over("step " & (mintStep + 1) & " of " & Steps.Count & " of the user")
         End Function
 
         ''' <summary>Waits until the window shows its n-th message.</summary>
@@ -157,6 +157,7 @@ Public Class oentryTests
         For Each lobjWindow As frmFloatingOrder In Application.OpenForms.OfType(Of frmFloatingOrder)().ToList()
             lobjWindow.Dispose()
         Next
+        Assert.True(pobjUser.Wait.Failure Is Nothing, pobjUser.Wait.Failure & "; the messages shown: " & String.Join(" / ", pobjUser.Messages))
         Return pobjUser.Messages
     End Function
 

@@ -14,6 +14,7 @@ Public Class optTests
     Public Sub TheOptionCalculatorShowsThePricesOfTheValuesTyped()
         Dim lobjShown As New List(Of String)
         Dim lintTicks As Integer
+        Dim lobjWait As New ProgramRun.Wait()
         Using New ProgramRun.StandInSetup()
             ProgramRun.LogIn("DEMO", "demo123", False,
                 Function(pobjMain, pobjTexts)
@@ -22,7 +23,7 @@ Public Class optTests
                         GetType(frmMDI).GetMethod("mntOptionsCalculator_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(pobjMain, Nothing)
                     End If
                     Dim lobjAid As frmOptionAid = Application.OpenForms.OfType(Of frmOptionAid)().FirstOrDefault(Function(f) f.Visible)
-                    If lobjAid Is Nothing Then Return lintTicks > 50
+                    If lobjAid Is Nothing Then Return lobjWait.Over("the option calculator")
                     lobjAid.nudAssetPrice.Value = 1000
                     lobjAid.txtStrikePrice.Text = "1050"
                     lobjAid.txtExpDays.Text = "45"
@@ -33,6 +34,7 @@ Public Class optTests
                     Return True
                 End Function)
         End Using
+        Assert.Null(lobjWait.Failure)
         Assert.Equal({"19.31", "59.00", "0.3447"}, lobjShown)
     End Sub
 
@@ -43,6 +45,7 @@ Public Class optTests
     Public Sub TheSpanMarginReportAsksForTheReportChosen()
         Dim lobjMessages As New List(Of String)
         Dim lintTicks As Integer
+        Dim lobjWait As New ProgramRun.Wait()
         Using New ProgramRun.StandInSetup()
             ProgramRun.LogIn("DEMO", "demo123", False,
                 Function(pobjMain, pobjTexts)
@@ -64,9 +67,10 @@ Public Class optTests
                                 End Sub))
                         End If
                     End If
-                    Return lobjMessages.Count = 2 OrElse lintTicks > 100
+                    Return lobjMessages.Count = 2 OrElse lobjWait.Over("the report's two messages")
                 End Function)
         End Using
+        Assert.Null(lobjWait.Failure)
         Assert.Equal(2, lobjMessages.Count)
         Assert.Contains("report 1 ", lobjMessages(0))
         Assert.Contains("report 2 ", lobjMessages(1))

@@ -87,16 +87,12 @@ Public Class specialTests
     End Sub
 
     ''' <summary>
-    ''' A last step that looks, for a few ticks, for windows of the given types, and stores whether
-    ''' every one of them is open.
+    ''' A last step that waits, a minute at most, until the windows of the given types are all open.
     ''' </summary>
-    Private Shared Function AllOpen(ByVal pobjOpen As Action(Of Boolean), ByVal ParamArray pobjTypes() As Type) As Func(Of frmMDI, Boolean)
-        Dim lintTries As Integer = 0
+    Private Shared Function AllOpen(ByVal pobjWait As ProgramRun.Wait, ByVal ParamArray pobjTypes() As Type) As Func(Of frmMDI, Boolean)
         Return Function(main)
-                   lintTries += 1
                    Dim lblnOpen As Boolean = pobjTypes.All(Function(t) Application.OpenForms.Cast(Of Form)().Any(Function(f) f.Visible AndAlso t.IsInstanceOfType(f)))
-                   pobjOpen(lblnOpen)
-                   Return lblnOpen OrElse lintTries > 30
+                   Return lblnOpen OrElse pobjWait.Over("the open windows " & String.Join(", ", pobjTypes.Select(Function(t) t.Name)))
                End Function
     End Function
 
@@ -104,7 +100,7 @@ Public Class specialTests
     ' closed window and only looked for it among the open ones).
     <Fact>
     Public Sub TheOFSWindowOpensAgainAfterItWasCancelled()
-        Dim lblnOpen As Boolean
+        Dim lobjWait As New ProgramRun.Wait()
         Using New ProgramRun.StandInSetup()
             ProgramRun.LogIn("DEMO", "demo123", False, Steps(
                 Menu("OFS_Clicked"),
@@ -116,23 +112,23 @@ Public Class specialTests
                 End Function,
                 Function(main) Open(Of frmOFS)() Is Nothing,
                 Menu("OFS_Clicked"),
-                AllOpen(Sub(b) lblnOpen = b, GetType(frmOFS))))
+                AllOpen(lobjWait, GetType(frmOFS))))
         End Using
-        Assert.True(lblnOpen)
+        Assert.Null(lobjWait.Failure)
     End Sub
 
     ' The browser windows of the group (ELRANIX stocks, SLB market data) open from their menu
     ' items: their designers read the browser's saved state from the window's resources.
     <Fact>
     Public Sub TheBrowserWindowsOpenFromTheirMenuItems()
-        Dim lblnOpen As Boolean
+        Dim lobjWait As New ProgramRun.Wait()
         Using New ProgramRun.StandInSetup()
             ProgramRun.LogIn("DEMO", "demo123", False, Steps(
                 Menu("ELRANIXStocksToolStripMenuItem_Click"),
                 Menu("mnuMySLBMktData_Click"),
-                AllOpen(Sub(b) lblnOpen = b, GetType(frmELRANIXStocks), GetType(frmSLBMarketData))))
+                AllOpen(lobjWait, GetType(frmELRANIXStocks), GetType(frmSLBMarketData))))
         End Using
-        Assert.True(lblnOpen)
+        Assert.Null(lobjWait.Failure)
     End Sub
 
     ' The activity log (and the message log, which opens it) lists what happened to the user's

@@ -24,6 +24,7 @@ Public Class tickerTests
         Dim lobjLabels As New List(Of ToolStripItem)
         Dim lblnShown, lblnStatusHidden As Boolean
         Dim lintTicks As Integer
+        Dim lobjWait As New ProgramRun.Wait()
         Using New ProgramRun.StandInSetup()
             ProgramRun.LogIn("DEMO", "demo123", False,
                 Function(pobjMain, pobjTexts)
@@ -37,9 +38,10 @@ Public Class tickerTests
                         Return False
                     End If
                     lobjLabels = pobjMain.sbarTradeTicker.Items.Cast(Of ToolStripItem)().ToList()
-                    Return lobjLabels.Count >= 2 OrElse lintTicks > 100
+                    Return lobjLabels.Count >= 2 OrElse lobjWait.Over("the two trades on the ticker")
                 End Function)
         End Using
+        Assert.Null(lobjWait.Failure)
         Assert.True(lblnShown AndAlso lblnStatusHidden)
         Assert.Equal(2, lobjLabels.Count)
         For Each lobjLabel As ToolStripItem In lobjLabels

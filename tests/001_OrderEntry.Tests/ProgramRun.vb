@@ -74,7 +74,7 @@ Public NotInheritable Class ProgramRun
     ''' <summary>
     ''' A test's wait for the state its job needs: Over is False until a minute has passed since it
     ''' was first asked about what is waited for, then True, and keeps what was waited for in Failure
-    ''' for the test's message. A wait for something else starts its own minute.
+    ''' for the test's failure (Check). A wait for something else starts its own minute.
     ''' </summary>
     Public NotInheritable Class Wait
         Private mobjClock As Stopwatch
@@ -91,6 +91,11 @@ Public NotInheritable Class ProgramRun
             Failure = "Waited a minute for " & pstrFor
             Return True
         End Function
+
+        ''' <summary>Fails the test with what a wait gave up on, if one did.</summary>
+        Public Sub Check()
+            If Failure IsNot Nothing Then Throw New Xunit.Sdk.XunitException(Failure)
+        End Sub
     End Class
 
     ''' <summary>

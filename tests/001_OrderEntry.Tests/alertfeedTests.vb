@@ -73,7 +73,7 @@ Public Class alertfeedTests
                     Return False
                 End Function)
             If gobjUserAlertController IsNot Nothing Then gobjUserAlertController.StopBroadcastPump = True
-            Assert.Null(lobjWait.Failure)
+            lobjWait.Check()
             Assert.Equal(0L, lintBefore)
             Assert.Equal(1L, lintAfter)
         End Using

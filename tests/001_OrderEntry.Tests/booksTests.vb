@@ -55,7 +55,7 @@ Public Class booksTests
                     Return lobjRows.Count >= pintRows OrElse lobjWait.Over(pintRows & " rows in the book")
                 End Function)
         End Using
-        Assert.Null(lobjWait.Failure)
+        lobjWait.Check()
         pstrBuy = lstrBuy
         pstrSell = lstrSell
         Return lobjRows

@@ -78,7 +78,7 @@ Public Class infoTests
                     Next
                     Return True
                 End Function)
-            Assert.Null(lobjWait.Failure)
+            lobjWait.Check()
             Assert.Equal(pstrExpected, String.Join("|", lobjRows))
         End Using
     End Sub

@@ -88,7 +88,7 @@ Public Class mwTests
                 End Function)
         End Using
         Assert.Null(lobjError)
-        Assert.Null(lobjWait.Failure)
+        lobjWait.Check()
         Assert.Equal(1, lobjWatch.ctlMarketWatch.MaxRow)
         Assert.Equal("35001", lobjWatch.ctlMarketWatch.GetCellData(0, 0))
         Assert.Equal("0", lstrBefore)

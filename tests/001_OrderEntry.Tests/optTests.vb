@@ -34,7 +34,7 @@ Public Class optTests
                     Return True
                 End Function)
         End Using
-        Assert.Null(lobjWait.Failure)
+        lobjWait.Check()
         Assert.Equal({"19.31", "59.00", "0.3447"}, lobjShown)
     End Sub
 
@@ -70,7 +70,7 @@ Public Class optTests
                     Return lobjMessages.Count = 2 OrElse lobjWait.Over("the report's two messages")
                 End Function)
         End Using
-        Assert.Null(lobjWait.Failure)
+        lobjWait.Check()
         Assert.Equal(2, lobjMessages.Count)
         Assert.Contains("report 1 ", lobjMessages(0))
         Assert.Contains("report 2 ", lobjMessages(1))

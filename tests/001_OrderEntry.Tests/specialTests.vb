@@ -114,7 +114,7 @@ Public Class specialTests
                 Menu("OFS_Clicked"),
                 AllOpen(lobjWait, GetType(frmOFS))))
         End Using
-        Assert.Null(lobjWait.Failure)
+        lobjWait.Check()
     End Sub
 
     ' The browser windows of the group (ELRANIX stocks, SLB market data) open from their menu
@@ -128,7 +128,7 @@ Public Class specialTests
                 Menu("mnuMySLBMktData_Click"),
                 AllOpen(lobjWait, GetType(frmELRANIXStocks), GetType(frmSLBMarketData))))
         End Using
-        Assert.Null(lobjWait.Failure)
+        lobjWait.Check()
     End Sub
 
     ' The activity log (and the message log, which opens it) lists what happened to the user's

@@ -41,7 +41,7 @@ Public Class tickerTests
                     Return lobjLabels.Count >= 2 OrElse lobjWait.Over("the two trades on the ticker")
                 End Function)
         End Using
-        Assert.Null(lobjWait.Failure)
+        lobjWait.Check()
         Assert.True(lblnShown AndAlso lblnStatusHidden)
         Assert.Equal(2, lobjLabels.Count)
         For Each lobjLabel As ToolStripItem In lobjLabels

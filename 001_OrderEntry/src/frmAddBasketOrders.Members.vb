@@ -12,87 +12,115 @@ Partial Public Class frmAddBasketOrders
         End Get
     End Property
 
-    Friend Shared BasketOrderFlag As Object
+    ''' <summary>The mark of an order that is part of a basket (its Field3).</summary>
+    Friend Const BasketOrderFlag As String = "BasketOrderFlag"
 
     Friend Shared BasketRefNoColumn As Object
 
-    Friend Shared DFL_BackOffice As Object
+    ''' <summary>The back office id a pro order shows, the one it is sent under.</summary>
+    Friend Const DFL_BackOffice As String = PRO_BACKOFFICE_ID
 
-    Friend Shared f_Delivery As Object
+    Friend Shared ReadOnly f_Delivery As String = Constants.OrderBean.f_Delivery
 
-    Friend Shared f_ScriptDetail As Object
+    ''' <summary>The field names of the later scripts of a basket order, numbered from 2.</summary>
+    Friend Shared ReadOnly f_ScriptDetail As String = Constants.OrderBean.f_ScriptDetail
 
-    Friend Shared f_TotalBasketOrders As Object
+    Friend Shared ReadOnly f_TotalBasketOrders As String = Constants.OrderBean.f_TotalBasketOrders
 
-    Friend Shared General_Key As Object
+    ''' <summary>The field of the user's id.</summary>
+    Friend Shared ReadOnly General_Key As String = Constants.UserBean.f_Id
 
-    Friend Shared GetBasketNames As Object
+    Friend Const GetBasketNames As String = General.GetBasketNames
 
-    Friend Shared GetBasketOrderDetail As Object
+    Friend Const GetBasketOrderDetail As String = General.GetBasketOrderDetail
 
-    Friend Shared GetBasketTrades As Object
+    Friend Const GetBasketTrades As String = General.GetBasketTrades
 
     Friend Shared Sub HandleRestrictedClose(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Shared ias_BackOfficeID As Object
+    ''' <summary>The keys of the window's messages in the program's resources.</summary>
+    Friend Const ias_BackOfficeID As String = "ias_BackOfficeID"
+    Friend Const ias_BuySell As String = "ias_BuySell"
+    Friend Const ias_CanNotPlaceOrderForOwnId As String = "ias_CanNotPlaceOrderForOwnId"
+    Friend Const ias_IncorrectQuantity As String = "ias_IncorrectQuantity"
+    Friend Const ias_NoAmount As String = "ias_NoAmount"
+    Friend Const ias_PlaceOrder As String = "ias_PlaceOrder"
+    Friend Const ias_ScriptNotExists As String = "ias_ScriptNotExists"
+    Friend Const ias_SelectBasketOrder As String = "ias_SelectBasketOrder"
+    Friend Const ias_Success As String = "ias_Success"
 
-    Friend Shared ias_BuySell As Object
-
-    Friend Shared ias_CanNotPlaceOrderForOwnId As Object
-
-    Friend Shared ias_IncorrectQuantity As Object
-
-    Friend Shared ias_NoAmount As Object
-
-    Friend Shared ias_PlaceOrder As Object
-
-    Friend Shared ias_ScriptNotExists As Object
-
-    Friend Shared ias_SelectBasketOrder As Object
-
-    Friend Shared ias_Success As Object
-
-    Friend Shared IsAllowClientOrder As Object
+    ''' <summary>Whether the user orders for clients as well as for himself (the login's pro client flag).</summary>
+    Friend Shared ReadOnly Property IsAllowClientOrder As Boolean
+        Get
+            Return 큕.Globals.gblnProClient
+        End Get
+    End Property
 
     Friend Shared IsCloseRestricted As Object
 
-    Friend Shared ObjUserBean As Object
+    ''' <summary>The login of the session.</summary>
+    Friend Shared ReadOnly Property ObjUserBean As Utilities.UtilitiesHelper.UtilityLoginDetails
+        Get
+            Return gobjUtilityLoginDetails
+        End Get
+    End Property
 
     Friend Shared OpenFormsList As Object
 
-    Friend Shared OpenStatus As Object
+    Friend Const OpenStatus As String = General.STATUS_OPEN_VALUE
 
-    Friend Shared PlaceBasketOrders As Object
+    Friend Const PlaceBasketOrders As String = General.PlaceBasketOrders
 
     Friend Const PRO As String = "PRO"
 
     Friend Const PRO_BACKOFFICE_ID As String = "PRO_BACKOFFICE_ID"
 
-    Friend Shared Pro_No As Object
+    Friend Const Pro_No As String = General.YESNO_N
 
-    Friend Shared Function ResourcesMessagesString(ByVal ParamArray args() As Object) As Object
-        Return Nothing
+    ''' <summary>
+    ''' The message of the program's resources under the key; those resources are not in the tree,
+    ''' so the key stands for its text.
+    ''' </summary>
+    Friend Shared Function ResourcesMessagesString(ByVal pstrKey As String) As String
+        Return pstrKey
     End Function
 
-    Friend Shared ScriptEngineObj As Object
+    ''' <summary>The scripts of the masters.</summary>
+    Friend Shared ReadOnly Property ScriptEngineObj As Utilities.UtilitiesHelper.UtilityScript
+        Get
+            Return gobjBusinessLogic.ScriptDetails
+        End Get
+    End Property
 
-    Friend Shared ScriptSeperator As Object
+    ''' <summary>Separates the name from the symbol, series and quantity of a later script of a basket order.</summary>
+    Friend Const ScriptSeperator As String = General.SCRIP_DETAILS_KEY_SEPARATOR
 
-    Friend Shared Sub SetControlFontSize(ByVal ParamArray args() As Object)
+    ''' <summary>Sets the font size of every control in the container, and of the controls within them.</summary>
+    Friend Shared Sub SetControlFontSize(ByVal pobjContainer As Control, ByVal psngSize As Single)
+        For Each lobjControl As Control In pobjContainer.Controls
+            lobjControl.Font = New Font(lobjControl.Font.FontFamily, psngSize, lobjControl.Font.Style)
+            SetControlFontSize(lobjControl, psngSize)
+        Next
     End Sub
 
-    Friend Const SUCCESS_FLAG As String = "SUCCESS_FLAG"
+    Friend Const SUCCESS_FLAG As String = General.SUCCESS_FLAG
 
-    Friend Shared TokenSeperator As Object
+    Friend Const TokenSeperator As String = General.KEY_SEPERATOR_CHR
 
     Friend Const USER_KEY As String = "USER_KEY"
 
-    Friend Shared UtilityLoginObj As Object
+    ''' <summary>The session's business logic, which holds its login.</summary>
+    Friend Shared ReadOnly Property UtilityLoginObj As Utilities.BusinessLogic
+        Get
+            Return gobjBusinessLogic
+        End Get
+    End Property
 
-    Friend Shared ValueSeperator As Object
+    ''' <summary>Separates the symbol, series and quantity of a later script of a basket order.</summary>
+    Friend Const ValueSeperator As String = General.VALUES_DELIMITER
 
-    Friend Shared Yes_Value As Object
+    Friend Const Yes_Value As String = General.YESNO_Y
 
     ''' <summary>The red, green and blue parts of the intraday/delivery check box's text colour.</summary>
     Friend Const CheckBoxForeColorRed As Byte = 0

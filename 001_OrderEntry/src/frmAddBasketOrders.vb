@@ -385,6 +385,8 @@ Public Class frmAddBasketOrders
     End Sub
 
     Public Sub FillBasketOrderDetail(ByVal pstrResult As String)
+        ' The reply comes on the request's thread; the list is filled on the form's.
+        If Me.InvokeRequired Then Me.BeginInvoke(New ResponseReturned(AddressOf FillBasketOrderDetail), pstrResult) : Return
         Try
             Dim objResponse As RecordHelper = New RecordHelper(pstrResult)
             If objResponse.getField(0, 0) = SUCCESS_FLAG Then
@@ -469,7 +471,7 @@ Public Class frmAddBasketOrders
     End Sub
 
     Private Sub ResponseReturned_IOS_BasketTrades(ByVal pstrResult As String)
-
+        If Me.InvokeRequired Then Me.BeginInvoke(ResponseReturnedDelegate, pstrResult) : Return
         Dim objResponse As RecordHelper = New RecordHelper(pstrResult)
         If objResponse.getField(0, 0) <> Constants.General.SUCCESS_FLAG Then
             ShowMessage(Me, objResponse.getField(0, 1), gstrMyTitle, Text, MessageBoxIcon.Information)
@@ -745,7 +747,7 @@ Public Class frmAddBasketOrders
     End Sub
 
     Public Sub FillBasketTrade(ByVal pstrResult As String)
-
+        If Me.InvokeRequired Then Me.BeginInvoke(New ResponseReturned(AddressOf FillBasketTrade), pstrResult) : Return
         Try
             Dim objResponse As RecordHelper = New RecordHelper(pstrResult)
             If objResponse.getField(0, 0) = SUCCESS_FLAG Then

@@ -1002,7 +1002,15 @@ Partial Public Class frmMDI
     Private pInstrumentID As Object
     Private pnlLoading As Object
     Private tmrMarketStatus As Object
-    Private ProdBasket As CommonFrontEnd.View.BasketForm
+    ''' <summary>The product basket window, the one the program keeps as Settings.objBasketForm.</summary>
+    Private Property ProdBasket As CommonFrontEnd.View.BasketForm
+        Get
+            Return Settings.objBasketForm
+        End Get
+        Set(ByVal value As CommonFrontEnd.View.BasketForm)
+            Settings.objBasketForm = value
+        End Set
+    End Property
     Private tmrClock As Object
     Private gobjIndicesReader As Object
     Private gobjTickerReader As Object

@@ -538,9 +538,21 @@ Partial Public Class frmMDI
 #End Region
 
 #Region "Handlers of the session's events"
-    ''' <summary>The basket and holdings views ask the server through the session's request path.</summary>
+    ''' <summary>
+    ''' The basket and holdings views ask the server through the session's request path; the reply
+    ''' goes to the RefreshForm of the view that asked, which the list it names tells: the client
+    ''' basket map's, the special holdings', else the product basket's.
+    ''' </summary>
     Private Function GetDataFrmSrv(ByVal pstrServlet As String, ByVal pstrParameters As String(), ByVal pstrValues As String(), ByVal pstrBasketList As String) As String
-        Return GetDataFromServer(pstrServlet, pstrParameters, pstrValues)
+        Dim lstrReply As String = GetDataFromServer(pstrServlet, pstrParameters, pstrValues)
+        If pstrBasketList = "BasketList" Then
+            Settings.objBasketForm.objclientBasketMap.objClientBasketMapVM.RefreshForm(lstrReply)
+        ElseIf pstrBasketList = CommonFrontEnd.Constants.HOLDINGS_PTFOLIO_FNO_CC Then
+            Settings.objSpecialHoldings.objSpHoldingsVM.RefreshForm(lstrReply)
+        Else
+            Settings.objBasketForm.objBasketVM.RefreshForm(lstrReply)
+        End If
+        Return lstrReply
     End Function
     Private Sub AddLinkToURL(ByVal pstrLinkName As String, ByVal pstrLinkURL As String)
         AddUsefullLink(pstrLinkName, pstrLinkURL)

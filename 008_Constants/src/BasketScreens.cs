@@ -25,6 +25,11 @@ namespace Constants
         public const String UserBasketListParams = "UserBasketListParams";
         public const String SaveUserBasketParams = "SaveUserBasketParams";
         public const String DeleteUserBasketParams = "DeleteUserBasketParams";
+        // The basket order window's (frmAddBasketOrders) requests.
+        public const String GetBasketNames = "GetBasketNames";
+        public const String GetBasketOrderDetail = "GetBasketOrderDetail";
+        public const String GetBasketTrades = "GetBasketTrades";
+        public const String PlaceBasketOrders = "PlaceBasketOrders";
         public const String DefaultBasketFilter = IsDefault + " = '" + TrueValue + "'";
         public const String UserBasketFilter = IsDefault + " = '" + FalseValue + "'";
         public const String rec = "|";

@@ -382,6 +382,8 @@ namespace Constants
         public static String f_ParticipantType_1 = "ParticipantType_1";
         public static String f_ParticipantType_V = "ParticipantType_V";
         public static String f_Reason_Append = "Reason_Append";
+        public static String f_ScriptDetail = "ScriptDetail";
+        public static String f_TotalBasketOrders = "TotalBasketOrders";
         public static String f_Units = "Units";
         public static String f_WorkingFlag = "WorkingFlag";
     }

@@ -100,6 +100,7 @@ namespace TradingServer
             AddOptionToolServlets();
             AddSearchServlets();
             AddTickerNewsServlets();
+            AddBasketServlets();
             market.Changed += Publish;
         }
 
@@ -113,6 +114,7 @@ namespace TradingServer
         partial void AddOptionToolServlets();
         partial void AddSearchServlets();
         partial void AddTickerNewsServlets();
+        partial void AddBasketServlets();
 
         public void Start(int port)
         {

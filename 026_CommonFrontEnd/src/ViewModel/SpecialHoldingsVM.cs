@@ -468,7 +468,7 @@ namespace CommonFrontEnd.ViewModel
             lstrValues = (string[])pValueList.ToArray(typeof(string));
             Array.Resize(ref lstrValues, lintCount + 2);
 
-            // The grid changes only when RefreshForm is given a reply; this call does not fill it.
+            // The host hands the reply to RefreshForm, which fills the grid.
             string lstrResult = GetDataFromServr(Constants.HOLDINGS_PTFOLIO_FNO_CC, lstrParameters, lstrValues, Constants.HOLDINGS_PTFOLIO_FNO_CC);
         }
 

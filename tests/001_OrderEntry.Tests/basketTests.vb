@@ -1,0 +1,167 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports Xunit
+
+''' <summary>
+''' The basket jobs of the main window, run from the handlers that the ribbon's menu events call,
+''' against the stand-in trading server: a basket is made and listed in the basket list, then sent
+''' as one order per scrip from the basket order window.
+''' </summary>
+Public Class basketTests
+
+    ''' <summary>
+    ''' A job as steps, each tried on the program's thread after a tick until it returns True, for a
+    ''' minute at most; a message that opens meanwhile is read into the texts given and answered Yes
+    ''' or OK.
+    ''' </summary>
+    Private Shared Function Steps(ByVal pobjWait As ProgramRun.Wait, ByVal pobjTexts As List(Of String), ByVal ParamArray pobjSteps() As Func(Of frmMDI, Boolean)) As Func(Of frmMDI, List(Of String), Boolean)
+        Dim lintStep As Integer = 0
+        Dim lblnBusy As Boolean
+        Return Function(main, texts)
+                   Dim lobjModal As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.Modal)
+                   If lobjModal IsNot Nothing Then
+                       ' The screens' message box is Mono's, which draws its text (kept in its field msgbox_text).
+                       Dim lobjText As FieldInfo = lobjModal.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
+                       pobjTexts.Add(If(lobjText Is Nothing, String.Join(" ", ProgramRun.Texts(lobjModal)), CStr(lobjText.GetValue(lobjModal))))
+                       Dim lobjAnswer As Button = ProgramRun.Buttons(lobjModal).FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes" OrElse b.Text.Replace("&", "") = "OK")
+                       If lobjAnswer Is Nothing Then lobjModal.Close() Else lobjAnswer.PerformClick()
+                       Return False
+                   End If
+                   If lintStep >= pobjSteps.Length OrElse pobjWait.Over("step " & (lintStep + 1) & " of the basket job; texts shown: " & String.Join(" / ", pobjTexts)) Then Return True
+                   If lblnBusy Then Return False
+                   lblnBusy = True
+                   main.BeginInvoke(New System.Action(Sub()
+                                                   Try
+                                                       If pobjSteps(lintStep)(main) Then lintStep += 1
+                                                   Finally
+                                                       lblnBusy = False
+                                                   End Try
+                                               End Sub))
+                   Return False
+               End Function
+    End Function
+
+    Private Shared Function Menu(ByVal pstrHandler As String) As Func(Of frmMDI, Boolean)
+        Return Function(main)
+                   GetType(frmMDI).GetMethod(pstrHandler, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic, Nothing, Type.EmptyTypes, Nothing).Invoke(main, Nothing)
+                   Return True
+               End Function
+    End Function
+
+    ''' <summary>Does what the user does in the open window of the type, once it is open and ready.</summary>
+    Private Shared Function InWindow(Of T As Form)(ByVal pobjDo As Func(Of T, Boolean)) As Func(Of frmMDI, Boolean)
+        Return Function(main)
+                   Dim lobjWindow As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
+                   Return lobjWindow IsNot Nothing AndAlso pobjDo(lobjWindow)
+               End Function
+    End Function
+
+    ''' <summary>A request of the logged-in user's session through the program's request routine.</summary>
+    Private Shared Function Post(ByVal pstrServlet As String, ByVal ParamArray pstrFields() As String) As String
+        Dim lobjNames As New List(Of String), lobjValues As New List(Of String)
+        For lintIndex As Integer = 0 To pstrFields.Length - 1 Step 2
+            lobjNames.Add(pstrFields(lintIndex))
+            lobjValues.Add(pstrFields(lintIndex + 1))
+        Next
+        Return GetDataFromServer(pstrServlet, lobjNames.Concat({"", ""}).ToArray(), lobjValues.Concat({"", ""}).ToArray())
+    End Function
+
+    ''' <summary>The ZALVITRO equity scrips (scrip code, symbol) in the masters beside the program.</summary>
+    Private Shared Sub AddScripsToMasters(ByVal ParamArray parrScrips() As String)
+        Dim lobjConnection As Finisar.SQLite.SQLiteConnection = Nothing
+        Utilities.LocalDbUtility.OpenDatabase(lobjConnection, Constants.General.DATABASE_MASTERS)
+        Using lobjCommand As Finisar.SQLite.SQLiteCommand = lobjConnection.CreateCommand()
+            lobjCommand.CommandText = "DROP TABLE IF EXISTS Securities; CREATE TABLE Securities (Id INTEGER, Symbol TEXT, Series TEXT, CompanyName TEXT, scriptcode INTEGER, " & Constants.NSESecurityBean.f_Token & " INTEGER)"
+            lobjCommand.ExecuteNonQuery()
+            For Each lstrScrip As String In parrScrips
+                lobjCommand.CommandText = "INSERT INTO Securities VALUES (" & lstrScrip.Split(" "c)(0) & ", '" & lstrScrip.Split(" "c)(1) & "', 'EQ', '" & lstrScrip.Split(" "c)(1) & " Ltd', " & lstrScrip.Split(" "c)(0) & ", -1)"
+                lobjCommand.ExecuteNonQuery()
+            Next
+        End Using
+        lobjConnection.Close()
+    End Sub
+
+    ''' <summary>Each ZALVITRO equity scrip (scrip code, price) traded on the server at its price: a sell and a buy of one share.</summary>
+    Private Shared Function Traded(ByVal ParamArray parrScrips() As String) As Func(Of frmMDI, Boolean)
+        Return Function(main)
+                   For Each lstrScrip As String In parrScrips
+                       For Each lstrSide As String In {Constants.General.SELL, Constants.General.BUY}
+                           Post(Constants.OrderConstants.URL_ADD_ORDER, Constants.OrderBean.f_BuySellIndicator, lstrSide, Constants.OrderBean.f_Volume, "1", Constants.OrderBean.f_Price, lstrScrip.Split(" "c)(1),
+                                Constants.OrderBean.f_Token, lstrScrip.Split(" "c)(0), Constants.OrderBean.f_Exchange, Constants.General.EX_ZALVITRO, Constants.OrderBean.f_Market, Constants.General.MKT_EQUITY_VALUE)
+                       Next
+                   Next
+                   Return True
+               End Function
+    End Function
+
+    ''' <summary>Adds the symbol with its share to the basket being made.</summary>
+    Private Shared Sub AddScrip(ByVal pobjList As frmListBasket, ByVal pstrSymbol As String, ByVal pintShare As Integer)
+        pobjList.cboExchange.SelectedIndex = 0
+        pobjList.txtSymbol.Text = pstrSymbol
+        pobjList.nudAddScriptWeightage.Value = pintShare
+        pobjList.btnAdd.PerformClick()
+    End Sub
+
+    ' The basket list makes a basket of two ZALVITRO scrips, 60 % ACME and 40 % BETA, and lists
+    ' it again from the server; the basket order window turns it into quantities for an amount of
+    ' 10000 at the scrips' last prices (100 and 50) and sends it as a buy of 60 ACME and 80 BETA,
+    ' which the server places and the window says so.
+    <Fact>
+    Public Sub ABasketMadeInTheBasketListIsSentAsOneOrderPerScrip()
+        Dim lobjWait As New ProgramRun.Wait()
+        Dim lobjListed As New List(Of String), lobjQuantities As New List(Of String)
+        Dim lobjTexts As New List(Of String), lobjOrders As New List(Of String)
+        Using New ProgramRun.StandInSetup()
+            AddScripsToMasters("500 ACME", "501 BETA")
+            ProgramRun.LogIn("DEMO", "demo123", False, Steps(lobjWait, lobjTexts,
+                Traded("500 100", "501 50"),
+                Menu("mntCreateBasket_Click"),
+                InWindow(Of frmListBasket)(Function(f)
+                                               f.btnNew.PerformClick()
+                                               f.txtNewBasket.Text = "TWO"
+                                               AddScrip(f, "ACME", 60)
+                                               AddScrip(f, "BETA", 40)
+                                               f.btnSave.PerformClick()
+                                               Return True
+                                           End Function),
+                InWindow(Of frmListBasket)(Function(f)
+                                               If f.cboUserBaskets.Items.Count = 0 Then Return False
+                                               f.cboUserBaskets.SelectedIndex = 0
+                                               f.btnUserBasketGo.PerformClick()
+                                               For lintRow As Integer = 0 To f.lsvUser.GetItemCount() - 1
+                                                   lobjListed.Add(f.lsvUser.GetItemAt(lintRow, 1) & " " & f.lsvUser.GetItemAt(lintRow, 2))
+                                               Next
+                                               Return True
+                                           End Function),
+                Menu("mntPlaceBasketOrder_Click"),
+                InWindow(Of frmAddBasketOrders)(Function(f)
+                                                    If f.cboBaskets.Items.Count = 0 Then Return False
+                                                    f.cboBaskets.SelectedIndex = 0
+                                                    f.nudAmount.Value = 10000
+                                                    f.btnGO.PerformClick()
+                                                    Return True
+                                                End Function),
+                InWindow(Of frmAddBasketOrders)(Function(f)
+                                                    If f.lsvDefault.GetItemCount() < 2 Then Return False
+                                                    For lintRow As Integer = 0 To f.lsvDefault.GetItemCount() - 1
+                                                        lobjQuantities.Add(f.lsvDefault.GetItemAt(lintRow, 1) & " " & f.lsvDefault.GetItemAt(lintRow, f.lsvDefault.GetColumnIndex(Constants.OrderBean.f_Units)))
+                                                    Next
+                                                    f.cboBuySell.SelectedItem = Constants.General.BUY
+                                                    f.ctlbackofficeid.SetTxtBackOfficeId = "DEMO"
+                                                    f.btnPlaceOrder.PerformClick()
+                                                    Return True
+                                                End Function),
+                Function(main)
+                    ' The orders of the server's book, as symbol|token|side|quantity.
+                    lobjOrders = Post(Constants.OrderConstants.URL_LIST_ORDER).Split("~"c).Select(Function(r) String.Join("|", r.Split("|"c).Skip(5).Take(4))).ToList()
+                    Return lobjTexts.Any(Function(t) t.Contains(frmAddBasketOrders.ias_Success))
+                End Function))
+        End Using
+        lobjWait.Check()
+        Assert.Equal({"ACME 60", "BETA 40"}, lobjListed.OrderBy(Function(r) r))
+        Assert.Equal({"ACME 60", "BETA 80"}, lobjQuantities.OrderBy(Function(r) r))
+        Assert.Contains("ACME|500|BUY|60", lobjOrders)
+        Assert.Contains("BETA|501|BUY|80", lobjOrders)
+    End Sub
+
+End Class

@@ -679,6 +679,14 @@ Partial Public Class frmMDI
         End If
     End Sub
     Private Sub OpenExercise(ByVal e As System.Windows.Forms.KeyEventArgs)
+        ' The scrip exercised is the one chosen in the active market watch, as order entry takes
+        ' it (token, exchange, market): its instrument type, token and segment.
+        Dim larrKey As String() = System.Text.RegularExpressions.Regex.Split(If(If(SelectedScripKeys(), New String() {}).FirstOrDefault(), String.Empty), "[^0-9A-Za-z]+")
+        Dim lobjScrip As Object = Nothing
+        If larrKey.Length >= 3 AndAlso IsNumeric(larrKey(0)) Then lobjScrip = gobjBusinessLogic.ScriptDetails.GetScriptByToken(CInt(larrKey(1)), CLng(larrKey(0)), CInt(larrKey(2)))
+        g_strSegment = If(lobjScrip Is Nothing, String.Empty, If(lobjScrip.InstrumentName, String.Empty))
+        g_dblToken = If(lobjScrip Is Nothing, 0, lobjScrip.Token)
+        intSgt = If(lobjScrip Is Nothing, 0, Utilities.UtilitiesHelper.UtilityEMS.GetSegment(g_strSegment, lobjScrip.Symbol))
         ' Equity segments cannot exercise. The warning is shown before any NCDEX check.
         If intSgt = SGT_EQUITY_VALUE Then
             MyMessage.Show(ExerciseInvalid, strAppName, Me.Text, CustomDialogIcons.CDIWarning)

@@ -580,10 +580,17 @@ Partial Public Class frmMDI
     Private Shared SpotRateURL As Object
     Private Shared ChromeExecName As Object
     Private intSgt As Integer
-    Private ExerciseInvalid As Object
-    Private strAppName As String
-    Private g_strSegment As Object
-    Private g_dblToken As Object
+    ''' <summary>The warning that the scrip chosen can't be exercised (its text is the program's resource, not in the tree).</summary>
+    Private Const ExerciseInvalid As String = "ExerciseInvalid"
+    ''' <summary>The program's title.</summary>
+    Private ReadOnly Property strAppName As String
+        Get
+            Return gstrMyTitle
+        End Get
+    End Property
+    ''' <summary>The instrument type, token and segment of the scrip the exercise is for.</summary>
+    Private g_strSegment As String
+    Private g_dblToken As Double
     Private objListOrderTradeMessages As frmListOrderTradeMessages
     Private ConstSelectCommand As Object
     Private constNoDatabaseError As Object

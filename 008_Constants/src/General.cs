@@ -919,8 +919,9 @@ namespace Constants
         public const String FORMTOOL_BULK_VALUE_UPDATE = "1";
         public const String FORM_NAME_CONTRACT_NCDEX = "FORM_NAME_CONTRACT_NCDEX";
         public const String FORM_NAME_SECURITY_DETAILS = "FORM_NAME_SECURITY_DETAILS";
-        public const String FOR_DELIVERY_CODE = "FOR_DELIVERY_CODE";
-        public const String FOR_EXERCISE_CODE = "FOR_EXERCISE_CODE";
+        /// <summary>The beginnings of the NCDEX instrument types that are delivered (futures) and exercised (options).</summary>
+        public const String FOR_DELIVERY_CODE = "FUT";
+        public const String FOR_EXERCISE_CODE = "OPT";
         public const String FrmNetPosition = "FrmNetPosition";
         public const String FrmNetPosition_TradeWise = "FrmNetPosition_TradeWise";
         public const String GENERAL_STR = "GENERAL_STR";

@@ -101,6 +101,7 @@ namespace TradingServer
             AddSearchServlets();
             AddTickerNewsServlets();
             AddBasketServlets();
+            AddExerciseServlets();
             market.Changed += Publish;
         }
 
@@ -115,6 +116,7 @@ namespace TradingServer
         partial void AddSearchServlets();
         partial void AddTickerNewsServlets();
         partial void AddBasketServlets();
+        partial void AddExerciseServlets();
 
         public void Start(int port)
         {

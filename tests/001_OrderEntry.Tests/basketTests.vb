@@ -3,9 +3,10 @@ Imports System.Windows.Forms
 Imports Xunit
 
 ''' <summary>
-''' The basket jobs of the main window, run from the handlers that the ribbon's menu events call,
-''' against the stand-in trading server: a basket is made and listed in the basket list, then sent
-''' as one order per scrip from the basket order window.
+''' The basket and exercise jobs of the main window, run from the handlers that the ribbon's menu
+''' events call, against the stand-in trading server: a basket is made and listed in the basket list,
+''' then sent as one order per scrip from the basket order window; the exercise of the contract
+''' chosen in the market watch lists its exercise requests.
 ''' </summary>
 Public Class basketTests
 
@@ -66,19 +67,18 @@ Public Class basketTests
         Return GetDataFromServer(pstrServlet, lobjNames.Concat({"", ""}).ToArray(), lobjValues.Concat({"", ""}).ToArray())
     End Function
 
-    ''' <summary>The ZALVITRO equity scrips (scrip code, symbol) in the masters beside the program.</summary>
-    Private Shared Sub AddScripsToMasters(ByVal ParamArray parrScrips() As String)
+    ''' <summary>The masters beside the program with the table made by the commands given.</summary>
+    Private Shared Sub AddToMasters(ByVal pstrCommands As String)
         Dim lobjConnection As Finisar.SQLite.SQLiteConnection = Nothing
         Utilities.LocalDbUtility.OpenDatabase(lobjConnection, Constants.General.DATABASE_MASTERS)
         Using lobjCommand As Finisar.SQLite.SQLiteCommand = lobjConnection.CreateCommand()
-            lobjCommand.CommandText = "DROP TABLE IF EXISTS Securities; CREATE TABLE Securities (Id INTEGER, Symbol TEXT, Series TEXT, CompanyName TEXT, scriptcode INTEGER, " & Constants.NSESecurityBean.f_Token & " INTEGER)"
+            lobjCommand.CommandText = pstrCommands
             lobjCommand.ExecuteNonQuery()
-            For Each lstrScrip As String In parrScrips
-                lobjCommand.CommandText = "INSERT INTO Securities VALUES (" & lstrScrip.Split(" "c)(0) & ", '" & lstrScrip.Split(" "c)(1) & "', 'EQ', '" & lstrScrip.Split(" "c)(1) & " Ltd', " & lstrScrip.Split(" "c)(0) & ", -1)"
-                lobjCommand.ExecuteNonQuery()
-            Next
         End Using
         lobjConnection.Close()
+        ' The program opens the masters afresh and finds the scrips.
+        If Utilities.UtilitiesHelper.UtilityScript.MastersConnection IsNot Nothing Then Utilities.UtilitiesHelper.UtilityScript.MastersConnection.Close()
+        Utilities.UtilitiesHelper.UtilityScript.MastersConnection = Nothing
     End Sub
 
     ''' <summary>Each ZALVITRO equity scrip (scrip code, price) traded on the server at its price: a sell and a buy of one share.</summary>
@@ -112,7 +112,9 @@ Public Class basketTests
         Dim lobjListed As New List(Of String), lobjQuantities As New List(Of String)
         Dim lobjTexts As New List(Of String), lobjOrders As New List(Of String)
         Using New ProgramRun.StandInSetup()
-            AddScripsToMasters("500 ACME", "501 BETA")
+            ' The ZALVITRO equity scrips ACME (scrip code 500) and BETA (501).
+            AddToMasters("DROP TABLE IF EXISTS Securities; CREATE TABLE Securities (Id INTEGER, Symbol TEXT, Series TEXT, CompanyName TEXT, scriptcode INTEGER, " & Constants.NSESecurityBean.f_Token & " INTEGER);" &
+                         "INSERT INTO Securities VALUES (500, 'ACME', 'EQ', 'ACME Ltd', 500, -1); INSERT INTO Securities VALUES (501, 'BETA', 'EQ', 'BETA Ltd', 501, -1)")
             ProgramRun.LogIn("DEMO", "demo123", False, Steps(lobjWait, lobjTexts,
                 Traded("500 100", "501 50"),
                 Menu("mntCreateBasket_Click"),
@@ -162,6 +164,54 @@ Public Class basketTests
         Assert.Equal({"ACME 60", "BETA 80"}, lobjQuantities.OrderBy(Function(r) r))
         Assert.Contains("ACME|500|BUY|60", lobjOrders)
         Assert.Contains("BETA|501|BUY|80", lobjOrders)
+    End Sub
+
+    ' An NCDEX option on a future (OPTFUT, token 40001) in the masters, and the user's request to
+    ' exercise 10 of it sent as the exercise window sends it; a market watch holding the contract,
+    ' its row chosen: Exercise from the menu opens the exercise window for the contract and the
+    ' action of an option (exercise), which asks the server and lists the request.
+    <Fact>
+    Public Sub TheExerciseOfTheScripChosenInTheWatchListsItsRequests()
+        Dim lobjWait As New ProgramRun.Wait()
+        Dim lobjTexts As New List(Of String), lobjRows As New List(Of String)
+        Dim lobjExercise As frmExerciseNCDEX = Nothing
+        Dim lobjWatch As frmMultiLegMW_1 = Nothing
+        Using New ProgramRun.StandInSetup()
+            AddToMasters("DROP TABLE IF EXISTS NCDEXContracts; CREATE TABLE NCDEXContracts (NCDID INTEGER, NCDTOKEN INTEGER, NCDINSTRUMENTNAME TEXT, NCDSYMBOL TEXT, NCDEXPIRYDATE INTEGER, NCDSTRIKEPRICE INTEGER, NCDOPTIONTYPE TEXT, NCDDisplayExpiryDate TEXT, NCDBoardLotQuantity INTEGER, NCDTickSize INTEGER, NCDName TEXT, NCDSequenceId INTEGER, NCDPriceNumerator INTEGER, NCDPriceDenominator INTEGER);" &
+                         "INSERT INTO NCDEXContracts VALUES (40001, 40001, 'OPTFUT', 'GUARSEED', 1451606400, 500000, 'CE', '20Apr2027', 10, 1, 'GUARSEED', 1, 1, 1)")
+            ProgramRun.LogIn("DEMO", "demo123", False, Steps(lobjWait, lobjTexts,
+                Function(main)
+                    Post(Constants.OrderConstants.URL_ADD_EXERCISE, Constants.ExerciseBean.f_Token, "40001", Constants.ExerciseBean.f_Symbol, "GUARSEED",
+                         Constants.ExerciseBean.f_InstrumentName, "OPTFUT", Constants.ExerciseBean.f_Quantity, "10")
+                    ' A watch of one leg (token and last price) with the contract's row, opened as the watch list opens it.
+                    Dim lintId As Integer = CInt(New RecordSplitter.RecordHelper(Post(Constants.MarketwatchConstants.URL_ADD_ARBITRAGE_MARKET_WATCH,
+                        Constants.MarketWatchBean.f_Name, "Options", Constants.MarketWatchBean.f_NoOfLegs, "1", Constants.MarketWatchBean.f_Field4, "^3^3", Constants.MarketwatchConstants.PARAMNUMBEROFMARKETWATCHFIELDS, "2",
+                        Constants.MarketWatchFieldBean.f_FieldId & "0", "1", Constants.MarketWatchFieldBean.f_LegId & "0", "0", Constants.MarketWatchFieldBean.f_FMId & "0", "0",
+                        Constants.MarketWatchFieldBean.f_FieldId & "1", "3", Constants.MarketWatchFieldBean.f_LegId & "1", "0", Constants.MarketWatchFieldBean.f_FMId & "1", "0")).getField(1, 0))
+                    Dim lobjValues() As String = {"1", lintId.ToString(), "3", "3", "40001", "GUARSEED", "", "OPTFUT", "", "", "", "0", "0"}
+                    Post(Constants.MarketwatchConstants.URL_ADD_ARBITRAGE_MARKET_WATCH_TOKENS, lobjValues.SelectMany(Function(v, i) {"p" & i, v}).ToArray())
+                    lobjWatch = New frmMultiLegMW_1() With {.MarketWatchId = lintId, .Text = "Options", .MdiParent = main}
+                    lobjWatch.Show()
+                    lobjWatch.LoadMultiLegMW(lintId)
+                    lobjWatch.ctlMarketWatch.CurRow = 0
+                    lobjWatch.Activate()
+                    Return True
+                End Function,
+                Menu("Exercisemenuitem_Click"),
+                InWindow(Of frmExerciseNCDEX)(Function(f)
+                                                  If f.ctlList.Items.Count = 0 Then Return False
+                                                  lobjExercise = f
+                                                  lobjRows.AddRange(f.ctlList.Items.Cast(Of ListViewItem)().Select(Function(i) String.Join("|", i.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(c) c.Text))))
+                                                  ' The watch closes as the user closes it (its question answered).
+                                                  f.BeginInvoke(New MethodInvoker(AddressOf lobjWatch.Close))
+                                                  Return True
+                                              End Function),
+                Function(main) lobjWatch.IsDisposed OrElse Not lobjWatch.Visible))
+        End Using
+        lobjWait.Check()
+        Assert.Equal(Constants.General.ORDER_TYPE_EXERCISE, lobjExercise.Status)
+        Assert.Equal(40001.0, lobjExercise.Token)
+        Assert.Equal({"40001|GUARSEED|OPTFUT|EXERCISE|10"}, lobjRows.Select(Function(r) String.Join("|", r.Split("|"c).Skip(1))))
     End Sub
 
 End Class

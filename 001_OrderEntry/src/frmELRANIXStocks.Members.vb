@@ -15,7 +15,12 @@ Partial Class frmELRANIXStocks
         Public Shared strRemoveKeySkipWord As Object
     End Class
 
-    Friend gWebLogin As Object
+    ''' <summary>The session's login, whose key ends the page's address.</summary>
+    Friend ReadOnly Property gWebLogin As Utilities.UtilitiesHelper.UtilityLoginDetails
+        Get
+            Return gobjUtilityLoginDetails
+        End Get
+    End Property
 
     Friend Const WEB_SERVER_URL_PATH As String = "WEB_SERVER_URL_PATH"
 

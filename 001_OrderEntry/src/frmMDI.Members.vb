@@ -379,8 +379,17 @@ Partial Public Class frmMDI
 #Region "Fields"
     ''' <summary>The start-of-heading character that separates the fields of a barcode slip.</summary>
     Private Const g_SOH As Char = ChrW(1)
-    Private g_blnCanManageUsers As Object
-    Private g_blnIsAdmin As Object
+    ''' <summary>Whether the user is the administrator (the login's admin record), who manages the users.</summary>
+    Private ReadOnly Property g_blnCanManageUsers As Boolean
+        Get
+            Return 큕.Globals.gblnIsAdminUser
+        End Get
+    End Property
+    Private ReadOnly Property g_blnIsAdmin As Boolean
+        Get
+            Return 큕.Globals.gblnIsAdminUser
+        End Get
+    End Property
     Private g_objAdminMessagesObject As frmAdminMessages
     Private g_objFormCollection As Hashtable
     Private g_objClientMessagesObject As GUI.frmClientMessages
@@ -561,7 +570,12 @@ Partial Public Class frmMDI
     Private gblnIsOrderConfirmOpen As Boolean
     Private gblnLockOverOrderEntry As Boolean
     Private gblnIsLockforReconnect As Boolean
-    Private objLastTimeTimer As Object
+    ''' <summary>The idle-lock timer (SetLockTerminal's), restarted when the terminal is unlocked.</summary>
+    Private ReadOnly Property objLastTimeTimer As Timer
+        Get
+            Return objfrmLockTerminalTimer
+        End Get
+    End Property
     Private gfrmLoginInstance As frmLogin
     Private gblnIsLockRestoreNeeded As Boolean
     Private ReadOnly Property glngAutoLogoutTimeout As Long
@@ -878,7 +892,12 @@ Partial Public Class frmMDI
     Private IsAnyFloatingPanelResized As Boolean
     Private objOFS As frmOFS
     Private SearchForm As Object
-    Private IndividualScriptLimitInTabs As Object
+    ''' <summary>The user's setting that windows open in tabs of the main window.</summary>
+    Private ReadOnly Property IndividualScriptLimitInTabs As Boolean
+        Get
+            Return gblnOpenInTab
+        End Get
+    End Property
     Private SearchMarketStatForm As Search.frmMarketStatistics
     Private Savetoexcel As Object
     Private FontDialog1 As Object

@@ -6,20 +6,21 @@ Imports Xunit
 ''' The basket and exercise jobs of the main window, run from the handlers that the ribbon's menu
 ''' events call, against the stand-in trading server: a basket is made and listed in the basket list,
 ''' then sent as one order per scrip from the basket order window; the exercise of the contract
-''' chosen in the market watch lists its exercise requests.
+''' chosen in the market watch lists its exercise requests; then what the main window's unlock and
+''' ELRANIX page read of the session.
 ''' </summary>
 Public Class basketTests
 
     ''' <summary>
     ''' A job as steps, each tried on the program's thread after a tick until it returns True, for a
-    ''' minute at most; a message that opens meanwhile is read into the texts given and answered Yes
-    ''' or OK.
+    ''' minute at most; a message box that opens meanwhile is read into the texts given and answered
+    ''' Yes or OK.
     ''' </summary>
     Private Shared Function Steps(ByVal pobjWait As ProgramRun.Wait, ByVal pobjTexts As List(Of String), ByVal ParamArray pobjSteps() As Func(Of frmMDI, Boolean)) As Func(Of frmMDI, List(Of String), Boolean)
         Dim lintStep As Integer = 0
         Dim lblnBusy As Boolean
         Return Function(main, texts)
-                   Dim lobjModal As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.Modal)
+                   Dim lobjModal As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.Modal AndAlso (f.GetType().Name = "MessageBoxForm" OrElse f.GetType().FullName = "CommonDialog.CustomDialogWindow"))
                    If lobjModal IsNot Nothing Then
                        ' The screens' message box is Mono's, which draws its text (kept in its field msgbox_text).
                        Dim lobjText As FieldInfo = lobjModal.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
@@ -28,7 +29,7 @@ Public Class basketTests
                        If lobjAnswer Is Nothing Then lobjModal.Close() Else lobjAnswer.PerformClick()
                        Return False
                    End If
-                   If lintStep >= pobjSteps.Length OrElse pobjWait.Over("step " & (lintStep + 1) & " of the basket job; texts shown: " & String.Join(" / ", pobjTexts)) Then Return True
+                   If lintStep >= pobjSteps.Length OrElse pobjWait.Over("step " & (lintStep + 1) & " of the job; texts shown: " & String.Join(" / ", pobjTexts)) Then Return True
                    If lblnBusy Then Return False
                    lblnBusy = True
                    main.BeginInvoke(New System.Action(Sub()
@@ -212,6 +213,47 @@ Public Class basketTests
         Assert.Equal(Constants.General.ORDER_TYPE_EXERCISE, lobjExercise.Status)
         Assert.Equal(40001.0, lobjExercise.Token)
         Assert.Equal({"40001|GUARSEED|OPTFUT|EXERCISE|10"}, lobjRows.Select(Function(r) String.Join("|", r.Split("|"c).Skip(1))))
+    End Sub
+
+    ' The terminal locked from the menu and unlocked with the login password locks again from the
+    ' menu (the unlock restarts the idle-lock timer and lets the terminal lock anew).
+    <Fact>
+    Public Sub TheUnlockedTerminalLocksAgain()
+        Dim lobjWait As New ProgramRun.Wait()
+        Dim lintLocked As Integer
+        Dim Lock As Func(Of frmMDI, Boolean) = Function(main)
+                                                   main.BeginInvoke(New System.Action(Sub() Menu("winLockTerminal_Click")(main)))
+                                                   Return True
+                                               End Function
+        Dim Unlock As Func(Of frmMDI, Boolean) = InWindow(Of frmLockTerminal)(Function(f)
+                                                                                 lintLocked += 1
+                                                                                 f.txtPassword.Text = "demo123"
+                                                                                 f.BeginInvoke(New System.Action(AddressOf f.btnLogin.PerformClick))
+                                                                                 Return True
+                                                                             End Function)
+        Dim Unlocked As Func(Of frmMDI, Boolean) = Function(main) Not Application.OpenForms.OfType(Of frmLockTerminal)().Any(Function(f) f.Visible)
+        Using New ProgramRun.StandInSetup()
+            ProgramRun.LogIn("DEMO", "demo123", False, Steps(lobjWait, New List(Of String), Lock, Unlock, Unlocked, Lock, Unlock, Unlocked))
+        End Using
+        lobjWait.Check()
+        Assert.Equal(2, lintLocked)
+    End Sub
+
+    ' The ELRANIX stocks page opens at the address that ends with the session's login key.
+    <Fact>
+    Public Sub TheELRANIXPageOpensWithTheSessionsLoginKey()
+        Dim lobjWait As New ProgramRun.Wait()
+        Dim lstrAddress As String = Nothing
+        Using New ProgramRun.StandInSetup()
+            ProgramRun.LogIn("DEMO", "demo123", False, Steps(lobjWait, New List(Of String),
+                Menu("ELRANIXStocksToolStripMenuItem_Click"),
+                InWindow(Of frmELRANIXStocks)(Function(f)
+                                                  lstrAddress = f.ctlWebBrowser.LocationURL
+                                                  Return True
+                                              End Function)))
+        End Using
+        lobjWait.Check()
+        Assert.EndsWith(gobjUtilityLoginDetails.LoginKeyValue, lstrAddress)
     End Sub
 
 End Class

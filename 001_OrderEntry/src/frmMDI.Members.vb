@@ -379,8 +379,17 @@ Partial Public Class frmMDI
 #Region "Fields"
     ''' <summary>The start-of-heading character that separates the fields of a barcode slip.</summary>
     Private Const g_SOH As Char = ChrW(1)
-    Private g_blnCanManageUsers As Object
-    Private g_blnIsAdmin As Object
+    ''' <summary>Whether the user is the administrator (the login's admin record), who manages the users.</summary>
+    Private ReadOnly Property g_blnCanManageUsers As Boolean
+        Get
+            Return 큕.Globals.gblnIsAdminUser
+        End Get
+    End Property
+    Private ReadOnly Property g_blnIsAdmin As Boolean
+        Get
+            Return 큕.Globals.gblnIsAdminUser
+        End Get
+    End Property
     Private g_objAdminMessagesObject As frmAdminMessages
     Private g_objFormCollection As Hashtable
     Private g_objClientMessagesObject As GUI.frmClientMessages
@@ -567,7 +576,12 @@ Partial Public Class frmMDI
     Private gblnIsOrderConfirmOpen As Boolean
     Private gblnLockOverOrderEntry As Boolean
     Private gblnIsLockforReconnect As Boolean
-    Private objLastTimeTimer As Object
+    ''' <summary>The idle-lock timer (SetLockTerminal's), restarted when the terminal is unlocked.</summary>
+    Private ReadOnly Property objLastTimeTimer As Timer
+        Get
+            Return objfrmLockTerminalTimer
+        End Get
+    End Property
     Private gfrmLoginInstance As frmLogin
     Private gblnIsLockRestoreNeeded As Boolean
     Private ReadOnly Property glngAutoLogoutTimeout As Long
@@ -586,10 +600,17 @@ Partial Public Class frmMDI
     Private Shared SpotRateURL As Object
     Private Shared ChromeExecName As Object
     Private intSgt As Integer
-    Private ExerciseInvalid As Object
-    Private strAppName As String
-    Private g_strSegment As Object
-    Private g_dblToken As Object
+    ''' <summary>The warning that the scrip chosen can't be exercised (its text is the program's resource, not in the tree).</summary>
+    Private Const ExerciseInvalid As String = "ExerciseInvalid"
+    ''' <summary>The program's title.</summary>
+    Private ReadOnly Property strAppName As String
+        Get
+            Return gstrMyTitle
+        End Get
+    End Property
+    ''' <summary>The instrument type, token and segment of the scrip the exercise is for.</summary>
+    Private g_strSegment As String
+    Private g_dblToken As Double
     Private objListOrderTradeMessages As frmListOrderTradeMessages
     Private ConstSelectCommand As Object
     Private constNoDatabaseError As Object
@@ -877,7 +898,12 @@ Partial Public Class frmMDI
     Private IsAnyFloatingPanelResized As Boolean
     Private objOFS As frmOFS
     Private SearchForm As Object
-    Private IndividualScriptLimitInTabs As Object
+    ''' <summary>The user's setting that windows open in tabs of the main window.</summary>
+    Private ReadOnly Property IndividualScriptLimitInTabs As Boolean
+        Get
+            Return gblnOpenInTab
+        End Get
+    End Property
     Private SearchMarketStatForm As Search.frmMarketStatistics
     Private Savetoexcel As Object
     Private FontDialog1 As Object
@@ -1008,7 +1034,15 @@ Partial Public Class frmMDI
     Private pInstrumentID As Object
     Private pnlLoading As Object
     Private tmrMarketStatus As Object
-    Private ProdBasket As CommonFrontEnd.View.BasketForm
+    ''' <summary>The product basket window, the one the program keeps as Settings.objBasketForm.</summary>
+    Private Property ProdBasket As CommonFrontEnd.View.BasketForm
+        Get
+            Return Settings.objBasketForm
+        End Get
+        Set(ByVal value As CommonFrontEnd.View.BasketForm)
+            Settings.objBasketForm = value
+        End Set
+    End Property
     Private tmrClock As Object
     Private gobjIndicesReader As Object
     Private gobjTickerReader As Object

@@ -102,6 +102,8 @@ namespace TradingServer
             AddTickerNewsServlets();
             AddMarginServlets();
             AddAccountServlets();
+            AddBasketServlets();
+            AddExerciseServlets();
             market.Changed += Publish;
         }
 
@@ -117,6 +119,8 @@ namespace TradingServer
         partial void AddTickerNewsServlets();
         partial void AddMarginServlets();
         partial void AddAccountServlets();
+        partial void AddBasketServlets();
+        partial void AddExerciseServlets();
 
         public void Start(int port)
         {

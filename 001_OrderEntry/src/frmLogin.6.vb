@@ -913,9 +913,8 @@ Partial Public Class frmLogin
                             objMarketWatch.Name = objLoginRecord.getField(2, intIndex * 3 + 3)
                             If objMarketWatch.Type = 1 Then
                                 Globals.gcolMarketWatch.Add(objMarketWatch)
-                                ' Each entry stores the original server position and the id as
-                                ' "position,id". The split below uses ',', so
-                                ' StringTable.CommaText must be a comma.
+                                ' Each entry stores the original server position and the id,
+                                ' joined by StringTable.CommaText, which the split below uses too.
                                 alNormalMW.Add(intIndex & StringTable.CommaText & objMarketWatch.Id)
                             ElseIf objMarketWatch.Type = 2 Then
                                 Globals.gcolArbitrageMarketWatch.Add(objMarketWatch)
@@ -948,7 +947,7 @@ Partial Public Class frmLogin
                             objMarketWatch = Nothing
                             intMWPosition = 0
                             intMWId = 0
-                            arrMWIds = CStr(alNormalMW(intCount)).Split(","c)
+                            arrMWIds = CStr(alNormalMW(intCount)).Split({StringTable.CommaText}, StringSplitOptions.None)
                             intMWPosition = CInt(arrMWIds(0))
                             intMWId = CInt(arrMWIds(1))
                             ' Watches are looked up by id in their typed collection, but the
@@ -964,7 +963,7 @@ Partial Public Class frmLogin
                             objMarketWatch = Nothing
                             intMWPosition = 0
                             intMWId = 0
-                            arrMWIds = CStr(alArbitrageMW(intCount)).Split(","c)
+                            arrMWIds = CStr(alArbitrageMW(intCount)).Split({StringTable.CommaText}, StringSplitOptions.None)
                             intMWPosition = CInt(arrMWIds(0))
                             intMWId = CInt(arrMWIds(1))
                             objMarketWatch = Globals.gcolArbitrageMarketWatch.MarketWatch(intMWId)
@@ -977,7 +976,7 @@ Partial Public Class frmLogin
                             objMarketWatch = Nothing
                             intMWPosition = 0
                             intMWId = 0
-                            arrMWIds = CStr(alSpreadMW(intCount)).Split(","c)
+                            arrMWIds = CStr(alSpreadMW(intCount)).Split({StringTable.CommaText}, StringSplitOptions.None)
                             intMWPosition = CInt(arrMWIds(0))
                             intMWId = CInt(arrMWIds(1))
                             objMarketWatch = Globals.gcolSpreadMarketWatch.MarketWatch(intMWId)

@@ -20,4 +20,20 @@ Partial Public Class frmMDI
                                End Sub))
     End Sub
 
+    ''' <summary>
+    ''' The main window as the multi-leg watches reach it (frmMultiLegMW_1's activation marks the
+    ''' active watch on it, and its open timer sends that watch's open message again).
+    ''' </summary>
+    Public ReadOnly Property objIfrmMDIMain As frmMDI
+        Get
+            Return Me
+        End Get
+    End Property
+
+    Public gblIsQVMarketWatch As Boolean
+    Public ActiveMarketWatch As String
+    Public CurFormName As frmMultiLegMW_1
+    ''' <summary>The portfolio strip the single-leg watches share; no file of the tree holds its window, so it stays Nothing.</summary>
+    Public GBLfrmPortF As Form
+
 End Class

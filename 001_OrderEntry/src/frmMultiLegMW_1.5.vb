@@ -12,7 +12,7 @@ Partial Public Class frmMultiLegMW_1
     ''' These timers are Shared, so every instance of this form starts and stops the same pair.
     ''' Activating any market watch restarts them, and deactivating any one stops them for all.
     ''' </summary>
-    Private Shared openTimer, autohideTimer As System.Timers.Timer
+    Private Shared openTimer As New System.Timers.Timer(clsOrderBook.iREFRESH_TIME_CONSTANT), autohideTimer As New System.Timers.Timer(clsOrderBook.iREFRESH_TIME_CONSTANT)
     Dim nooflegs As Integer
     Dim firstLegID As Integer
     Dim MktWatchCounter As Integer

@@ -190,6 +190,8 @@ Partial Public Class frmMultiLegMW_1
     Shared Sub New()
         AddHandler mtmrGreekRefreshTimer.Elapsed, AddressOf mtmrGreekRefreshTimer_Elapsed
         AddHandler mtmrAutoRefreshMarketWatch.Elapsed, AddressOf mTimerElapsedEvent
+        AddHandler openTimer.Elapsed, AddressOf OnTimedEvent
+        AddHandler autohideTimer.Elapsed, AddressOf OnTimedEvent2
     End Sub
 #End Region
 

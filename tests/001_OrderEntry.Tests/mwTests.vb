@@ -94,4 +94,53 @@ Public Class mwTests
         Assert.Equal("10525", lstrAfter)
     End Sub
 
+    ' The watch closes as the user closes it, its question answered with its first button; True
+    ' when it has closed.
+    Private Shared Function CloseWatch(ByVal pobjMain As frmMDI, ByVal pobjWatch As Form) As Boolean
+        Dim lobjQuestion As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.Modal)
+        If lobjQuestion IsNot Nothing Then
+            ProgramRun.Buttons(lobjQuestion).First().PerformClick()
+        ElseIf pobjWatch.Visible AndAlso Not pobjWatch.IsDisposed AndAlso pobjWatch.Tag Is Nothing Then
+            pobjWatch.Tag = "closing"
+            pobjMain.BeginInvoke(New MethodInvoker(AddressOf pobjWatch.Close))
+        End If
+        Return pobjWatch.IsDisposed OrElse Not pobjWatch.Visible
+    End Function
+
+    ' A user with two saved watches, the second his default, logs in again: the login opens the
+    ' default watch (the login's records 2 and 3) with its row, and no other.
+    <Fact>
+    Public Sub TheLoginOpensTheUsersDefaultWatchWithItsRows()
+        Dim lintDefault As Integer
+        Dim lobjOpen As List(Of frmMultiLegMW_1) = Nothing
+        Dim lobjClock As Diagnostics.Stopwatch = Nothing
+        Dim lobjTexts As New List(Of String)
+        Using New ProgramRun.StandInSetup()
+            ProgramRun.LogIn("DEMO", "demo123", False,
+                Function(main, texts)
+                    MakeWatch("Futures")
+                    lintDefault = MakeWatch("Second")
+                    modMDI.GetDataFromServer(Constants.MarketwatchConstants.URL_SAVE_DEFAULT_MARKET_WATCH, {Constants.MarketwatchConstants.MARKETWATCHID, "", ""}, {lintDefault.ToString(), "", ""})
+                    Return True
+                End Function)
+            ProgramRun.LogIn("DEMO", "demo123", False,
+                Function(main, texts)
+                    If lobjClock Is Nothing Then lobjClock = Diagnostics.Stopwatch.StartNew()
+                    lobjTexts = texts
+                    If lobjOpen Is Nothing Then
+                        Dim lobjWatches As List(Of frmMultiLegMW_1) = Application.OpenForms.OfType(Of frmMultiLegMW_1)().ToList()
+                        If lobjWatches.Count = 0 OrElse lobjWatches(0).ctlMarketWatch.MaxRow = 0 Then Return lobjClock.Elapsed.TotalSeconds > 60
+                        lobjOpen = lobjWatches
+                    End If
+                    Return lobjOpen.All(Function(w) CloseWatch(main, w)) OrElse lobjClock.Elapsed.TotalSeconds > 90
+                End Function)
+        End Using
+        Assert.True(lobjOpen IsNot Nothing, "no watch with its rows opened within a minute of the login, the windows saying: " & String.Join(" # ", lobjTexts))
+        Assert.Equal(1, lobjOpen.Count)
+        Assert.Equal(lintDefault, CInt(lobjOpen(0).MarketWatchId))
+        Assert.Equal("Second", lobjOpen(0).Text)
+        Assert.Equal(1, lobjOpen(0).ctlMarketWatch.MaxRow)
+        Assert.Equal("35001", lobjOpen(0).ctlMarketWatch.GetCellData(0, 0))
+    End Sub
+
 End Class

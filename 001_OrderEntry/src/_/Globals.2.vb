@@ -376,10 +376,16 @@ Partial Friend Module Globals
     End Sub
 
     ''' <summary>
-    ''' The market watch of the given id opens as a window of the main window.
+    ''' The market watch of the given id opens as a window of the main window, in the multi-leg
+    ''' watch whose grid the broadcast handler feeds (frmMultiLegMW_1, as the watch list opens it).
     ''' </summary>
     Public Sub OpenMarketWatchWindow(ByVal pintMarketWatchId As Integer, ByVal pstrName As String)
-        modMDI.OpenMarketWatch(pintMarketWatchId, pstrName)
+        Dim lfrmMarketWatch As New frmMultiLegMW_1()
+        lfrmMarketWatch.MarketWatchId = pintMarketWatchId
+        lfrmMarketWatch.Text = pstrName
+        lfrmMarketWatch.MdiParent = gobjMDI
+        lfrmMarketWatch.Show()
+        lfrmMarketWatch.LoadMultiLegMW(pintMarketWatchId)
     End Sub
 
     ''' <summary>

@@ -599,7 +599,7 @@ Public Class ScripAddMultiLeggedDummy
                 arrLstValue.Add(String.Empty)
                 arrLstName.Add(String.Empty)
                 arrLstValue.Add(String.Empty)
-                strMessageFromServer = modGlobal.SendDataToTomcat(ADD_MULTILEG_SERVICE, CType(arrLstName.ToArray(GetType(String)), String()), CType(arrLstValue.ToArray(GetType(String)), String()), False, Nothing, False, String.Empty)
+                strMessageFromServer = GetDataFromServer(ADD_MULTILEG_SERVICE, CType(arrLstName.ToArray(GetType(String)), String()), CType(arrLstValue.ToArray(GetType(String)), String()), False, Nothing, False, String.Empty)
             End If
 
             ' A Nothing reply raises no event at all.

@@ -11,14 +11,6 @@ Partial Class ScriptAddControl
 
     Friend FutureControl As Object
 
-    Friend Function GetContract(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing) As Object
-        Return Nothing
-    End Function
-
-    Friend Function GetSpreadContract(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing) As Object
-        Return Nothing
-    End Function
-
     Friend InstrumentControl As Object
 
     Friend Const KeyExchange As String = "KeyExchange"
@@ -88,25 +80,11 @@ Partial Class ScriptAddControl
     Friend Sub ResetContractSelectorAndControls(Optional ByVal p1 As Object = Nothing)
     End Sub
 
-    Friend ScriptDetailsLocal As Object
-
-    Friend Function SendDataViaHTTP(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing, Optional ByVal p4 As Object = Nothing, Optional ByVal p5 As Object = Nothing, Optional ByVal p6 As Object = Nothing, Optional ByVal p7 As Object = Nothing) As Object
-        Return Nothing
-    End Function
-
     Friend SLBControl As Object
 
     Friend SymbolControl As Object
 
     Friend thdSendData As Object
-
-    Friend Function ValidateContract(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing) As Boolean
-        Return Nothing
-    End Function
-
-    Friend Function ValidateSpreadContract(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing) As Boolean
-        Return Nothing
-    End Function
 
     ''' <summary>The exchange and market tables that the control fills its lists from.</summary>
     Private ReadOnly Property UtilityScript As Utilities.UtilitiesHelper.UtilityEMS

@@ -586,9 +586,9 @@ Public Class ScriptAddControl
             End If
         End If
         If intExchange > 0 AndAlso intMarket > 0 Then
-            Dim StackTrc As New Diagnostics.StackTrace
+            Dim StackTrc As New Diagnostics.StackTrace(1)
             ' The selector swap below runs only when the name of this method is not found in the
-            ' captured stack text.
+            ' stack of its callers, so a change made from within the swap does not swap again.
             If StackTrc.ToString().Trim().IndexOf(MethodInfo.GetCurrentMethod.Name) = -1 Then
                 If intMarket = General.MKT_REPO_VALUE Then
                     ctlRepoContractSelector.BringToFront()
@@ -834,7 +834,7 @@ Public Class ScriptAddControl
             arlNames.Add(EMPTY_STRING)
             arlValues.Add(EMPTY_STRING)
 
-            strResponse = SendDataViaHTTP(TOMCAT_REFRESH_MWATCH, arlNames.ToArray(GetType(System.String)), arlValues.ToArray(GetType(System.String)), False, Nothing, False, EMPTY_STRING)
+            strResponse = GetDataFromServer(TOMCAT_REFRESH_MWATCH, arlNames.ToArray(GetType(System.String)), arlValues.ToArray(GetType(System.String)), False, Nothing, False, EMPTY_STRING)
 
             ' This event is raised on the worker thread started in SetData, so its handlers run
             ' off the UI thread.
@@ -1136,9 +1136,9 @@ Public Class ScriptAddControl
             ' The local path takes the exchange from m_strExchange and tests m_strSymbol. The
             ' server path below takes the exchange from the combo and tests the selector's symbol.
             If m_blnUseLocalScripts OrElse m_blnScriptsDownloaded Then
-                blnValid = ScriptDetailsLocal.ValidateScript(CInt(UtilityScript.GetExchangeId(m_strExchange)), CInt(General.MKT_EQUITY_VALUE), Nothing, Nothing, Nothing, Nothing, ctlEQContractSelector.Symbol, ctlEQContractSelector.Series)
+                blnValid = gobjUtilityScript.ValidateScript(CInt(UtilityScript.GetExchangeId(m_strExchange)), CInt(General.MKT_EQUITY_VALUE), Nothing, Nothing, Nothing, Nothing, ctlEQContractSelector.Symbol, ctlEQContractSelector.Series)
                 If blnValid AndAlso m_strSymbol.Trim.Length > 0 Then
-                    Dim objSecurity As SecurityBase = ScriptDetailsLocal.GetScript(CInt(UtilityScript.GetExchangeId(m_strExchange)), CInt(General.MKT_EQUITY_VALUE), ctlEQContractSelector.Symbol, ctlEQContractSelector.Series)
+                    Dim objSecurity As SecurityBase = gobjUtilityScript.GetScript(CInt(UtilityScript.GetExchangeId(m_strExchange)), CInt(General.MKT_EQUITY_VALUE), ctlEQContractSelector.Symbol, ctlEQContractSelector.Series)
                     If Not objSecurity Is Nothing Then
                         m_lngToken = objSecurity.Id
                         Symbol = objSecurity.Symbol
@@ -1183,9 +1183,9 @@ Public Class ScriptAddControl
             End If
         ElseIf strMarketId = General.MKT_REPO_VALUE Then
             If Not m_objBusinessLogic Is Nothing Then
-                blnValid = ValidateContract(ctlRepoContractSelector, CInt(UtilityScript.GetExchangeId(m_strExchange)), CInt(strMarketId))
+                blnValid = ValidateRepoContractBasedOnExchangeNMarket(ctlRepoContractSelector, CInt(UtilityScript.GetExchangeId(m_strExchange)), CInt(strMarketId))
                 If blnValid Then
-                    Dim objContract As ContractBase = GetContract(ctlRepoContractSelector, CInt(UtilityScript.GetExchangeId(m_strExchange)))
+                    Dim objContract As ContractBase = GetRepoContractBasedOnExchange(ctlRepoContractSelector, CInt(UtilityScript.GetExchangeId(m_strExchange)))
                     If Not objContract Is Nothing Then
                         m_lngToken = objContract.Id
                         m_strExchange = cboExchange.Text.Trim()
@@ -1200,9 +1200,9 @@ Public Class ScriptAddControl
             End If
         ElseIf strMarketId = General.MKT_SLB_VALUE Then
             If Not m_objBusinessLogic Is Nothing Then
-                blnValid = ValidateContract(ctlSlbContractSelector, CInt(UtilityScript.GetExchangeId(cboExchange.Text.Trim())), CInt(strMarketId))
+                blnValid = ValidateContractBasedOnExchangeNMarketForSLB(ctlSlbContractSelector, CInt(UtilityScript.GetExchangeId(cboExchange.Text.Trim())), CInt(strMarketId))
                 If blnValid Then
-                    Dim objContract As ContractBase = GetContract(ctlSlbContractSelector, CInt(UtilityScript.GetExchangeId(cboExchange.Text.Trim())))
+                    Dim objContract As ContractBase = GetContractBasedOnExchangeSLB(ctlSlbContractSelector, CInt(UtilityScript.GetExchangeId(cboExchange.Text.Trim())))
                     If Not objContract Is Nothing Then
                         m_lngToken = objContract.Id
                         m_strExchange = cboExchange.Text.Trim()
@@ -1218,9 +1218,9 @@ Public Class ScriptAddControl
         ElseIf (strMarketId = General.MKT_DERIVATIVE_VALUE OrElse strMarketId = General.MKT_CURRENCY_VALUE OrElse strMarketId = General.MKT_COMMODITIES_VALUE OrElse strMarketId = General.MKT_SLB_VALUE OrElse strMarketId = General.MKT_DEBT_VALUE OrElse strMarketId = General.MKT_ITP_VALUE) AndAlso _
                 (cboContractType.Text.Trim() <> General.MENU_ITEM_CASH OrElse UtilityScript.GetExchangeId(cboExchange.Text.Trim()) <> General.EX_NSE_VALUE) Then
             If Not m_objBusinessLogic Is Nothing Then
-                blnValid = ValidateContract(ctlContractSelector, CInt(UtilityScript.GetExchangeId(cboExchange.Text.Trim())), CInt(strMarketId))
+                blnValid = ValidateContractBasedOnExchangeNMarket1(ctlContractSelector, CInt(UtilityScript.GetExchangeId(cboExchange.Text.Trim())), CInt(strMarketId))
                 If blnValid Then
-                    Dim objContract As ContractBase = GetContract(ctlContractSelector, CInt(UtilityScript.GetExchangeId(cboExchange.Text.Trim())))
+                    Dim objContract As ContractBase = GetContractBasedOnExchange1(ctlContractSelector, CInt(UtilityScript.GetExchangeId(cboExchange.Text.Trim())))
                     If Not objContract Is Nothing Then
                         m_strExchange = cboExchange.Text.Trim()
                         m_strMarket = cboMarket.Text.Trim()
@@ -1247,9 +1247,9 @@ Public Class ScriptAddControl
                 ' IIf evaluates both branches and returns Object, so CInt turns the chosen literal
                 ' into the market id for the spread lookup. Only derivative or currency can reach
                 ' this branch, and the first literal goes with derivative.
-                blnValid = ValidateSpreadContract(ctlContractSelector, CInt(UtilityScript.GetExchangeId(cboExchange.Text.Trim())), CInt(IIf(strMarketId = General.MKT_DERIVATIVE_VALUE, "200", "400")))
+                blnValid = ValidateContractBasedOnExchangeNMarket200(ctlContractSelector, CInt(UtilityScript.GetExchangeId(cboExchange.Text.Trim())), CInt(IIf(strMarketId = General.MKT_DERIVATIVE_VALUE, "200", "400")))
                 If blnValid Then
-                    Dim objContract As ContractBase = GetSpreadContract(ctlContractSelector, CInt(UtilityScript.GetExchangeId(cboExchange.Text.Trim())), CInt(IIf(strMarketId = General.MKT_DERIVATIVE_VALUE, 200, 400)))
+                    Dim objContract As ContractBase = GetContractBasedOnExchange200(ctlContractSelector, CInt(UtilityScript.GetExchangeId(cboExchange.Text.Trim())), CInt(IIf(strMarketId = General.MKT_DERIVATIVE_VALUE, 200, 400)))
                     If Not objContract Is Nothing Then
                         m_strExchange = cboExchange.Text.Trim()
                         m_strMarket = cboMarket.Text.Trim()

@@ -305,12 +305,14 @@ Partial Public Class frmMultiLegMW_1
         If Not (gblnLimitCheck = True AndAlso mMarketWatchHelper.MaxLegs > 1) OrElse gobjScriptsCollection IsNot Nothing Then
             Dim lintLeg As Integer
             For lintLeg = 0 To gobjScriptsCollection.getctlScript.NumberOfLegs - 1
+                ' The bar keeps each leg's row under the watch id and the leg (its AddLegs).
+                Dim lstrLeg As String = gobjScriptsCollection.getctlScript.MarketWatchId & ScripAddMultiLeggedDummy.cLMN & lintLeg
                 ' Each leg's key is built from token, exchange id and market id, in the same order
                 ' as MW_Datahash keys. The first leg already present stops the add.
-                If Me.mMarketWatchHelper.MW_Datahash.Contains(gobjScriptsCollection.getctlScript.GetToken(CType(lintLeg, String)) & CONST_TOKEN_DELIMETER & gScriptSearchControls.GetExchangeId(gobjScriptsCollection.getctlScript.GetExchange(CType(lintLeg, String))) & CONST_TOKEN_DELIMETER & gScriptSearchControls.GetMarketId(gobjScriptsCollection.getctlScript.GetMarket(CType(lintLeg, String)))) Then
+                If Me.mMarketWatchHelper.MW_Datahash.Contains(gobjScriptsCollection.getctlScript.GetToken(lstrLeg) & CONST_TOKEN_DELIMETER & gScriptSearchControls.GetExchangeId(gobjScriptsCollection.getctlScript.GetExchange(lstrLeg)) & CONST_TOKEN_DELIMETER & gScriptSearchControls.GetMarketId(gobjScriptsCollection.getctlScript.GetMarket(lstrLeg))) Then
                     ' Legs are reported 1-based to the user.
-                    MyMessage.Show(MESSAGE_DUPLICATED_SYMBOL_LIMIT_IS_BEGINS_1 & gobjScriptsCollection.getctlScript.GetSymbol(lintLeg) & MESSAGE_DUPLICATED_SYMBOL_LIMIT_IS_BEGINS_2 & gobjScriptsCollection.getctlScript.GetExchange(CType(lintLeg, String)) & MESSAGE_DUPLICATED_SYMBOL_LIMIT_IS_BEGINS_3 & (lintLeg + 1), glbl_strApplicationName, Me.Text, CustomDialogIcons.Error)
-                    Dim lintRowPosition As Integer = Me.MultiLegMW1.GetRowPositionOfKey(gobjScriptsCollection.getctlScript.GetToken(CType(lintLeg, String)) & CONST_TOKEN_DELIMETER & gScriptSearchControls.GetExchangeId(gobjScriptsCollection.getctlScript.GetExchange(CType(lintLeg, String))) & CONST_TOKEN_DELIMETER & gScriptSearchControls.GetMarketId(gobjScriptsCollection.getctlScript.GetMarket(CType(lintLeg, String))), gobjScriptsCollection.getctlScript.NumberOfLegs)
+                    MyMessage.Show(MESSAGE_DUPLICATED_SYMBOL_LIMIT_IS_BEGINS_1 & gobjScriptsCollection.getctlScript.GetSymbol(lintLeg) & MESSAGE_DUPLICATED_SYMBOL_LIMIT_IS_BEGINS_2 & gobjScriptsCollection.getctlScript.GetExchange(lstrLeg) & MESSAGE_DUPLICATED_SYMBOL_LIMIT_IS_BEGINS_3 & (lintLeg + 1), glbl_strApplicationName, Me.Text, CustomDialogIcons.Error)
+                    Dim lintRowPosition As Integer = Me.MultiLegMW1.GetRowPositionOfKey(gobjScriptsCollection.getctlScript.GetToken(lstrLeg) & CONST_TOKEN_DELIMETER & gScriptSearchControls.GetExchangeId(gobjScriptsCollection.getctlScript.GetExchange(lstrLeg)) & CONST_TOKEN_DELIMETER & gScriptSearchControls.GetMarketId(gobjScriptsCollection.getctlScript.GetMarket(lstrLeg)), gobjScriptsCollection.getctlScript.NumberOfLegs)
                     Me.MultiLegMW1.OnItemClicked(lintRowPosition, MultiLegMW1.CurCol)
                     gobjScriptsCollection.getctlScript.Focus()
                     Return

@@ -357,7 +357,12 @@ Partial Class frmMultiLegMW_1
         End Get
     End Property
 
-    Friend gobjScriptsCollection As Object
+    ''' <summary>The scrip bar bound to the active watch (ShowScripAddControl's).</summary>
+    Friend ReadOnly Property gobjScriptsCollection As frmScripAdd
+        Get
+            Return gfrmScripAdd
+        End Get
+    End Property
 
     ''' <summary>The scrip look-ups of the masters, under the name the scrip search reads them.</summary>
     ''' <summary>

@@ -764,7 +764,7 @@ namespace Constants
         public const String INVALID_APP_CONFIG_KEY = "Invalid app config key";
         public const String INVALID_CONTRACT_ROLLOVER = "Invalid contract rollover";
         public const String INVALID_SCRIPT_MESSAGE = "Invalid script";
-        public const String IS_MORE_INFO_REQUIRED = "Is more info required";
+        public const bool IS_MORE_INFO_REQUIRED = false;
         public const String LOGIN_BACK_OFFICE = "LOGIN_BACK_OFFICE";
         public const String LOGIN_FRONT_OFFICE = "LOGIN_FRONT_OFFICE";
         public const String LOGIN_TITLE = "Login title";
@@ -842,7 +842,7 @@ namespace Constants
         /// fields and compare ids with it, so it is a number that no record has.
         /// </summary>
         public const String ADD_MODE = "-1";
-        public const String ADD_MULTILEG_SERVICE = "ADD_MULTILEG_SERVICE";
+        public const String ADD_MULTILEG_SERVICE = "/AddArbitrageMarketWatchTokens";
         public const String ALTERNATE_ROWS_ON = "ON";
         public const String ALTERNATE_ROWS_ONLY_DRC_MTA = "ALTERNATE_ROWS_ONLY_DRC_MTA";
         public const String AUTOMATIC = "AUTOMATIC";

@@ -10,14 +10,16 @@ Imports Xunit
 Public Class mwTests
 
     ' The requests the watch screens send: a single-leg watch showing the token and the last
-    ' price of its leg, then a row of one scrip (NIFTY future 35001, derivatives).
-    Private Shared Function MakeWatch(ByVal pstrName As String) As Integer
+    ' price of its leg, then (unless told not to) a row of one scrip (NIFTY future 35001,
+    ' derivatives).
+    Friend Shared Function MakeWatch(ByVal pstrName As String, Optional ByVal pblnWithRow As Boolean = True) As Integer
         Dim lstrReply As String = modMDI.GetDataFromServer(Constants.MarketwatchConstants.URL_ADD_ARBITRAGE_MARKET_WATCH,
             {Constants.MarketWatchBean.f_Name, Constants.MarketWatchBean.f_NoOfLegs, Constants.MarketWatchBean.f_Field4, Constants.MarketwatchConstants.PARAMNUMBEROFMARKETWATCHFIELDS,
              Constants.MarketWatchFieldBean.f_FieldId & "0", Constants.MarketWatchFieldBean.f_LegId & "0", Constants.MarketWatchFieldBean.f_FMId & "0",
              Constants.MarketWatchFieldBean.f_FieldId & "1", Constants.MarketWatchFieldBean.f_LegId & "1", Constants.MarketWatchFieldBean.f_FMId & "1", "", ""},
             {pstrName, "1", "^2^2", "2", "1", "0", "0", "3", "0", "0", "", ""})
         Dim lintId As Integer = CInt(New RecordSplitter.RecordHelper(lstrReply).getField(1, 0))
+        If Not pblnWithRow Then Return lintId
         Dim lobjValues As New List(Of String) From {"1", lintId.ToString(), "2", "2", "35001", "NIFTY", "", "FUTIDX", "", "", "", "0", "0", "", ""}
         modMDI.GetDataFromServer(Constants.MarketwatchConstants.URL_ADD_ARBITRAGE_MARKET_WATCH_TOKENS, lobjValues.Select(Function(v, i) "p" & i).ToArray(), lobjValues.ToArray())
         Return lintId
@@ -25,7 +27,7 @@ Public Class mwTests
 
     ' A buy and a sell of the scrip at one price trade on the server, whose feed sends the
     ' scrip's touchline to the sessions that asked for it.
-    Private Shared Sub Trade(ByVal pstrToken As String, ByVal pstrPrice As String)
+    Friend Shared Sub Trade(ByVal pstrToken As String, ByVal pstrPrice As String)
         For Each lstrSide As String In {Constants.General.BUY, Constants.General.SELL}
             modMDI.GetDataFromServer(Constants.OrderConstants.URL_ADD_ORDER,
                 {Constants.OrderBean.f_BuySellIndicator, Constants.OrderBean.f_Volume, Constants.OrderBean.f_Price, Constants.OrderBean.f_Token, Constants.OrderBean.f_Exchange, Constants.OrderBean.f_Market, "", ""},
@@ -96,7 +98,7 @@ Public Class mwTests
 
     ' The watch closes as the user closes it, its question answered with its first button; True
     ' when it has closed.
-    Private Shared Function CloseWatch(ByVal pobjMain As frmMDI, ByVal pobjWatch As Form) As Boolean
+    Friend Shared Function CloseWatch(ByVal pobjMain As frmMDI, ByVal pobjWatch As Form) As Boolean
         Dim lobjQuestion As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.Modal)
         If lobjQuestion IsNot Nothing Then
             ProgramRun.Buttons(lobjQuestion).First().PerformClick()

@@ -1,0 +1,113 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports Xunit
+
+''' <summary>
+''' The scrip bar of a multi-leg watch (F4), through the program's start against the stand-in
+''' server.
+''' </summary>
+Public Class mw2Tests
+
+    ' A futures contract in the masters beside the program (ACME, token 35001, NSE derivatives).
+    Private Shared Sub AddContractToMasters()
+        Dim lobjConnection As Finisar.SQLite.SQLiteConnection = Nothing
+        Utilities.LocalDbUtility.OpenDatabase(lobjConnection, Constants.General.DATABASE_MASTERS)
+        Using lobjCommand As Finisar.SQLite.SQLiteCommand = lobjConnection.CreateCommand()
+            lobjCommand.CommandText = "CREATE TABLE IF NOT EXISTS Contracts (NCNID INTEGER, NCNTOKEN INTEGER, NCNINSTRUMENTNAME TEXT, NCNSYMBOL TEXT, NCNEXPIRYDATE INTEGER, NCNSTRIKEPRICE INTEGER, NCNOPTIONTYPE TEXT, DisplayExpiryDate TEXT, NCNBoardLotQuantity INTEGER, NCNTickSize INTEGER, NCNName TEXT, NCNSequenceId INTEGER);" &
+                "DELETE FROM Contracts WHERE NCNTOKEN = 35001;" &
+                "INSERT INTO Contracts VALUES (35001, 35001, 'FUTSTK', 'ACME', 1451606400, -1, 'XX', '26Jan2027', 50, 5, 'ACME', 1)"
+            lobjCommand.ExecuteNonQuery()
+        End Using
+        lobjConnection.Close()
+        If Utilities.UtilitiesHelper.UtilityScript.MastersConnection IsNot Nothing Then Utilities.UtilitiesHelper.UtilityScript.MastersConnection.Close()
+        Utilities.UtilitiesHelper.UtilityScript.MastersConnection = Nothing
+    End Sub
+
+    ' One order of 50 of the scrip 35001 on the server.
+    Private Shared Sub Order(ByVal pstrSide As String, ByVal pstrPrice As String)
+        modMDI.GetDataFromServer(Constants.OrderConstants.URL_ADD_ORDER,
+            {Constants.OrderBean.f_BuySellIndicator, Constants.OrderBean.f_Volume, Constants.OrderBean.f_Price, Constants.OrderBean.f_Token, Constants.OrderBean.f_Exchange, Constants.OrderBean.f_Market, "", ""},
+            {pstrSide, "50", pstrPrice, "35001", "2", "2", "", ""})
+    End Sub
+
+    ' The rows of the watch as the server keeps them.
+    Private Shared Function ServerRows(ByVal pintWatchId As Long) As String
+        Return New RecordSplitter.RecordHelper(modMDI.GetDataFromServer(Constants.MarketwatchConstants.URL_LIST_ARBITRAGE_MARKET_WATCH,
+            {"USERID", "MARKETWATCHID", "", ""}, {"DEMO", pintWatchId.ToString(), "", ""})).getField(0, 2)
+    End Function
+
+    ' The watch opens as the watch list opens it, in the main window.
+    Private Shared Function OpenWatch(ByVal pobjMain As frmMDI, ByVal pintId As Integer) As frmMultiLegMW_1
+        Dim lobjWatch As New frmMultiLegMW_1() With {.MarketWatchId = pintId, .Text = "Futures", .MdiParent = pobjMain}
+        lobjWatch.Show()
+        lobjWatch.LoadMultiLegMW(pintId)
+        Return lobjWatch
+    End Function
+
+    ' The scrip bar's row: the user picks the exchange, the market and the contract (instrument,
+    ' symbol, its first expiry) and presses Enter in the bar.
+    Private Shared Sub ChooseInBar(ByVal pobjMain As frmMDI, ByVal pstrSymbol As String)
+        Dim lobjRow As ScriptAddControl = modMDI.gfrmScripAdd.ctlScriptAdd.Controls.OfType(Of ScriptAddControl)().First()
+        lobjRow.cboExchange.Text = Constants.General.EX_NSE
+        lobjRow.cboMarket.Text = Constants.General.MKT_DERIVATIVE
+        lobjRow.ctlContractSelector.InstrumentName = "FUTSTK"
+        lobjRow.ctlContractSelector.Symbol = pstrSymbol
+        lobjRow.ctlContractSelector.ExpiryDate = lobjRow.ctlContractSelector.ExpiryDates.FirstOrDefault()
+        lobjRow.ctlContractSelector.OptionType = "XX"
+        pobjMain.BeginInvoke(New MethodInvoker(Sub() GetType(frmScripAdd).GetMethod("ProcessCmdKey", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(modMDI.gfrmScripAdd, {New Message(), Keys.Enter})))
+    End Sub
+
+    ' F4 in a watch opens its scrip bar; a contract of the masters chosen there is added to the
+    ' watch on the server and in the window, whose new row follows the next trade; a symbol the
+    ' masters don't hold is refused by the bar's own check, with its message, and reaches
+    ' neither.
+    <Fact>
+    Public Sub TheScripBarAddsAContractOfTheMastersToTheWatchAndRefusesOneTheyDontHold()
+        Dim lobjWatch As frmMultiLegMW_1 = Nothing
+        Dim lobjSeen As New List(Of String)
+        Dim lstrRefusal As String = Nothing
+        Dim lintStep As Integer = 0
+        Dim lobjClock As Diagnostics.Stopwatch = Diagnostics.Stopwatch.StartNew()
+        modMDI.gfrmScripAdd = Nothing
+        Using New ProgramRun.StandInSetup()
+            ProgramRun.LogIn("DEMO", "demo123", False,
+                Function(main, texts)
+                    Dim lobjQuestion As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.Modal)
+                    Select Case lintStep
+                        Case 0
+                            AddContractToMasters()
+                            lobjWatch = OpenWatch(main, mwTests.MakeWatch("Futures", False))
+                            lintStep = 1
+                            GetType(frmMultiLegMW_1).GetMethod("frmMultileg_KeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(lobjWatch, {lobjWatch, New KeyEventArgs(Keys.F4)})
+                            ChooseInBar(main, "ACME")
+                        Case 1
+                            If lobjWatch.ctlMarketWatch.MaxRow = 0 AndAlso lobjClock.Elapsed.TotalSeconds < 60 Then Return False
+                            lobjSeen.Add("row " & lobjWatch.ctlMarketWatch.GetCellData(0, 0) & ", server rows " & ServerRows(lobjWatch.MarketWatchId))
+                            mwTests.Trade("35001", "105.25")
+                            lobjClock.Restart()
+                            lintStep = 2
+                        Case 2
+                            If lobjWatch.ctlMarketWatch.GetCellData(0, 1) <> "10525" AndAlso lobjClock.Elapsed.TotalSeconds < 60 Then Return False
+                            lobjSeen.Add("last " & lobjWatch.ctlMarketWatch.GetCellData(0, 1))
+                            ChooseInBar(main, "ZENITH")
+                            lobjClock.Restart()
+                            lintStep = 3
+                        Case 3
+                            If lobjQuestion Is Nothing AndAlso lobjClock.Elapsed.TotalSeconds < 60 Then Return False
+                            If lobjQuestion IsNot Nothing Then
+                                lstrRefusal = String.Join(" ", ProgramRun.Texts(lobjQuestion))
+                                ProgramRun.Buttons(lobjQuestion).First().PerformClick()
+                            End If
+                            lobjSeen.Add("rows " & lobjWatch.ctlMarketWatch.MaxRow & ", server rows " & ServerRows(lobjWatch.MarketWatchId))
+                            lintStep = 4
+                        Case 4
+                            Return mwTests.CloseWatch(main, lobjWatch) OrElse lobjClock.Elapsed.TotalSeconds > 90
+                    End Select
+                    Return False
+                End Function)
+        End Using
+        Assert.Equal({"row 35001, server rows 1", "last 10525", "rows 1, server rows 1"}, lobjSeen)
+        Assert.Contains("Please select a valid contract.", lstrRefusal)
+    End Sub
+
+End Class

@@ -489,7 +489,6 @@ Partial Public Class frmMDI
         gfrmMDIMain.BroadcastMessageReceived(gfrmMDIMain, New SocketConnection.MessageArrivedEventArgs(pstrMessage))
     End Sub
     Private ExWm_Seperator As Object
-    Private gobjConsolidatedMBP As Object
     ''' <summary>The alerts controller that the login made: the feed's prices and indices reach its alerts.</summary>
     Private ReadOnly Property gobjMWIndicesAlerts As UserAlertsController
         Get
@@ -525,7 +524,6 @@ Partial Public Class frmMDI
     Private gobjAlert As Object
     Private gblnGetDataForStocks As Boolean
     Private gblnLoadOrdersTrades As Boolean
-    Private gobjListMBPBuySell As Object
     Private gblnClosingSocket As Boolean
     Private gblnNonConfigData As Boolean
     Private gblnMarketSummaryData As Boolean
@@ -994,11 +992,6 @@ Partial Public Class frmMDI
     Private BestBuyWindow As Object
     Private SellValueWindow As Object
     Private BestSellWindow As Object
-    Private gintIDSWindowMarketID As Integer
-    Private gintIDSWindowToken As Integer
-    Private gintIDSWindowExchange As Integer
-    Private gintIDSWindowExpToken As Integer
-    Private gintIDSWindowPopupCallingControlExchangeId As Integer
     Private pInstrumentID As Object
     Private pnlLoading As Object
     Private tmrMarketStatus As Object

@@ -36,4 +36,61 @@ Partial Public Class frmMDI
     ''' <summary>The portfolio strip the single-leg watches share; no file of the tree holds its window, so it stays Nothing.</summary>
     Public GBLfrmPortF As Form
 
+    ''' <summary>
+    ''' The scrip chosen in the active market watch (the first of SelectedScripKeys: token, exchange
+    ''' id, market id), which the market by price windows open on: its market, its token (the
+    ''' contract's, for a derivative) and its exchange, by the name they look its id up by.
+    ''' </summary>
+    Private ReadOnly Property gintIDSWindowMarketID As Integer
+        Get
+            Return CInt(Val(SelectedScripPart(2)))
+        End Get
+    End Property
+
+    Private ReadOnly Property gintIDSWindowToken As Long
+        Get
+            Return CLng(Val(SelectedScripPart(0)))
+        End Get
+    End Property
+
+    Private ReadOnly Property gintIDSWindowExpToken As Long
+        Get
+            Return gintIDSWindowToken
+        End Get
+    End Property
+
+    Private ReadOnly Property gintIDSWindowExchange As String
+        Get
+            Return UtilsSearchId.GetExchangeString(SelectedScripPart(1))
+        End Get
+    End Property
+
+    Private ReadOnly Property gintIDSWindowPopupCallingControlExchangeId As String
+        Get
+            Return gintIDSWindowExchange
+        End Get
+    End Property
+
+    ''' <summary>A part of the first chosen scrip's key; empty when no scrip is chosen.</summary>
+    Private Function SelectedScripPart(ByVal pintPart As Integer) As String
+        Dim larrKeys As String() = SelectedScripKeys()
+        If larrKeys Is Nothing OrElse larrKeys.Length = 0 Then Return String.Empty
+        Dim larrKey As String() = System.Text.RegularExpressions.Regex.Split(larrKeys(0), "[^0-9A-Za-z]+")
+        Return If(larrKey.Length > pintPart, larrKey(pintPart), String.Empty)
+    End Function
+
+    ''' <summary>The market by price window that ShowMarketByPrice opens; the feed's market pictures fill it.</summary>
+    Private ReadOnly Property gobjListMBPBuySell As frmMarketByPrice
+        Get
+            Return gfrmMarketByPrice
+        End Get
+    End Property
+
+    ''' <summary>026's consolidated market by price window, which OpenConsolidatedMBP opens and keeps in its Utils.</summary>
+    Private ReadOnly Property gobjConsolidatedMBP As CommonFrontEnd.View.ConsolidatedMBP.ConsolidatedMBP
+        Get
+            Return CommonFrontEnd.ViewModel.Utils.ConsMBPWindow
+        End Get
+    End Property
+
 End Class

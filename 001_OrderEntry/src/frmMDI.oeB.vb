@@ -15,7 +15,7 @@ Partial Class frmMDI
     ''' </summary>
     Private Function SelectedScripKeys() As String()
         Dim lobjActive As Form = ActiveMdiChild
-        If TypeOf lobjActive Is frmMultiLegMW_1 Then Return DirectCast(lobjActive, frmMultiLegMW_1).ctlMultiLegMW.GetCurrentKeys()
+        If TypeOf lobjActive Is frmMultiLegMW_1 Then Return DirectCast(lobjActive, frmMultiLegMW_1).ctlMarketWatch.GetCurrentKeys()
         If TypeOf lobjActive Is IBaseForm Then
             Dim lobjForm As IBaseForm = DirectCast(lobjActive, IBaseForm)
             Dim lobjToken As Object = lobjForm.GetValue("TOKEN")

@@ -31,8 +31,8 @@ End Class
 
 ''' <summary>
 ''' The market by price window: the buy and sell depth of the scrips it shows. TokenString holds
-''' their keys (expiry^exchange^token, joined by "~"), from which the open and close messages of
-''' the market-by-price feed are built.
+''' their keys (token^exchange^market, as the alerts subscribe a scrip's market picture, joined by
+''' "~"), from which the open and close messages of the market-by-price feed are built.
 ''' </summary>
 Public Class frmMarketByPrice
     Inherits GUI.cmpForm
@@ -60,8 +60,8 @@ Public Class frmMarketByPrice
     Public Sub ShowScrip(ByVal pstrExchangeId As String, ByVal pstrMarketId As String, ByVal pstrToken As String)
         If Not ctlBuyDepth.ByPassSymChange Then ctlBuyDepth.Items.Clear()
         If Not ctlSellDepth.ByPassSymChange Then ctlSellDepth.Items.Clear()
-        TokenString = String.Join(General.KEY_SEPERATOR_CHR, "0", pstrExchangeId, pstrToken)
-        Tag = String.Join(General.KEY_SEPERATOR_CHR, pstrToken, pstrExchangeId, pstrMarketId)
+        TokenString = String.Join(General.KEY_SEPERATOR_CHR, pstrToken, pstrExchangeId, pstrMarketId)
+        Tag = TokenString
     End Sub
 
     ''' <summary>
@@ -78,18 +78,24 @@ Public Class frmMarketByPrice
     End Function
 
     ''' <summary>
-    ''' Fills the depth from a market-by-price message: after the code, time, exchange, token and
-    ''' market come the buy levels and then the sell levels, each as orders | quantity | price.
+    ''' Fills the depth from a market-by-price message (message 60 of the broadcast relay): after
+    ''' the code, time, exchange, market, three tokens, volume and the last trade (price, change
+    ''' sign, change, change %, quantity, time, average price) come five buy levels and then five
+    ''' sell levels, each as quantity | price | orders. The feed arrives on its own thread; the
+    ''' depth is filled on the window's.
     ''' </summary>
     Public Sub UpdateMBP(ByVal pstrMessage As String)
+        If InvokeRequired Then
+            BeginInvoke(New Action(Of String)(AddressOf UpdateMBP), pstrMessage)
+            Return
+        End If
         Dim larrFields As String() = pstrMessage.Split("|"c)
         Dim lobjLevels As New List(Of String())
-        For lintIndex As Integer = 5 To larrFields.Length - 3 Step 3
-            lobjLevels.Add({larrFields(lintIndex), larrFields(lintIndex + 1), larrFields(lintIndex + 2)})
+        For lintIndex As Integer = 15 To 42 Step 3
+            lobjLevels.Add({larrFields(lintIndex + 2), larrFields(lintIndex), larrFields(lintIndex + 1)})
         Next
-        Dim lintBuyLevels As Integer = lobjLevels.Count \ 2
-        ctlBuyDepth.ShowLevels(lobjLevels.Take(lintBuyLevels))
-        ctlSellDepth.ShowLevels(lobjLevels.Skip(lintBuyLevels))
+        ctlBuyDepth.ShowLevels(lobjLevels.Take(5))
+        ctlSellDepth.ShowLevels(lobjLevels.Skip(5))
     End Sub
 
 End Class

@@ -3,7 +3,12 @@
 ''' </summary>
 Partial Class frmScripAddNew
 
-    Friend activeMDIMarketWatch As Object
+    ''' <summary>The main window, whose market by price (F6) and order entry (F1, F2) for the active watch's scrip the bar's keys open.</summary>
+    Friend ReadOnly Property activeMDIMarketWatch As frmMDI
+        Get
+            Return gfrmMDIMain
+        End Get
+    End Property
 
     Friend g_blnIsL2L3 As Boolean
 

@@ -755,6 +755,8 @@ Partial Module modMDI
             gstrBroadcastMode = objConnPorts.BroadcastMode
 
             gblnBroadcastOverHTTP = objConnPorts.BroadCastOverHTTP
+            ' The feed's requests (SendMessagesOverSocket) go over HTTP in that mode.
+            gblnConnectOnHTTP = gblnBroadcastOverHTTP
 
 
         Catch Exc As Exception

@@ -3,8 +3,8 @@ Imports System.Windows.Forms
 Imports Xunit
 
 ''' <summary>
-''' The scrip bar of a multi-leg watch (F4), through the program's start against the stand-in
-''' server.
+''' The scrip bar of a multi-leg watch (F4) and the market by price of a watch's scrip, through
+''' the program's start against the stand-in server.
 ''' </summary>
 Public Class mw2Tests
 
@@ -108,6 +108,50 @@ Public Class mw2Tests
         End Using
         Assert.Equal({"row 35001, server rows 1", "last 10525", "rows 1, server rows 1"}, lobjSeen)
         Assert.Contains("Please select a valid contract.", lstrRefusal)
+    End Sub
+
+    ' A buy at 100 and a sell at 101 of the watch's scrip rest on the server; the market depth of
+    ' the scrip chosen in the watch (the ribbon's market by price) shows them as its best bid and
+    ' offer, and a buy that takes the offer empties the sell side.
+    <Fact>
+    Public Sub TheMarketByPriceOfTheChosenScripShowsTheBestBidAndOfferAndFollowsTheNextTrade()
+        Dim lobjWatch As frmMultiLegMW_1 = Nothing
+        Dim lobjSeen As New List(Of String)
+        Dim lintStep As Integer = 0
+        Dim lobjClock As Diagnostics.Stopwatch = Diagnostics.Stopwatch.StartNew()
+        ' The best level of each side as the window shows it: quantity and price.
+        Dim lobjBest = Function(pobjDepth As MarketDepthControl) If(pobjDepth.Items.Count = 0, "", pobjDepth.Items(0).SubItems(1).Text & " @ " & pobjDepth.Items(0).SubItems(2).Text)
+        Using New ProgramRun.StandInSetup()
+            ProgramRun.LogIn("DEMO", "demo123", False,
+                Function(main, texts)
+                    Dim lobjDepth As frmMarketByPrice = modMDI.gfrmMarketByPrice
+                    Select Case lintStep
+                        Case 0
+                            Order(Constants.General.BUY, "100")
+                            Order(Constants.General.SELL, "101")
+                            lobjWatch = OpenWatch(main, mwTests.MakeWatch("Futures"))
+                            lintStep = 1
+                            ' The user clicks the scrip's row.
+                            lobjWatch.ctlMarketWatch.OnItemClicked(0, 0)
+                            main.mntMBP_Click()
+                        Case 1
+                            If (lobjDepth Is Nothing OrElse Not lobjDepth.Visible OrElse lobjBest(lobjDepth.ctlSellDepth) <> "50 @ 101.00") AndAlso lobjClock.Elapsed.TotalSeconds < 60 Then Return False
+                            lobjSeen.Add(lobjDepth.Tag & ": " & lobjBest(lobjDepth.ctlBuyDepth) & " / " & lobjBest(lobjDepth.ctlSellDepth))
+                            Order(Constants.General.BUY, "101")
+                            lobjClock.Restart()
+                            lintStep = 2
+                        Case 2
+                            If lobjBest(lobjDepth.ctlSellDepth) <> "0 @ 0.00" AndAlso lobjClock.Elapsed.TotalSeconds < 60 Then Return False
+                            lobjSeen.Add(lobjBest(lobjDepth.ctlBuyDepth) & " / " & lobjBest(lobjDepth.ctlSellDepth))
+                            lobjDepth.Close()
+                            lintStep = 3
+                        Case 3
+                            Return mwTests.CloseWatch(main, lobjWatch) OrElse lobjClock.Elapsed.TotalSeconds > 90
+                    End Select
+                    Return False
+                End Function)
+        End Using
+        Assert.Equal({"35001^2^2: 50 @ 100.00 / 50 @ 101.00", "50 @ 100.00 / 0 @ 0.00"}, lobjSeen)
     End Sub
 
 End Class

@@ -605,7 +605,12 @@ Partial Class frmMultiLegMW_1
 
     Friend Moguls As Object
 
-    Friend moListView As Object
+    ''' <summary>The watch's grid (the designer's ctlMarketWatch), its members bound when called.</summary>
+    Friend ReadOnly Property moListView As Object
+        Get
+            Return ctlMarketWatch
+        End Get
+    End Property
 
     Friend WithEvents mPnlShowQuoteDetails As New GUI.cmpTextbox
 

@@ -40,7 +40,7 @@ Public Class MultiLegMW
     Public Property CurCol As Integer
     Public Property SearchColumn As String
     Public Property IsActive As Boolean = True
-    Public Property ShowHeader As Boolean = True
+    Private mblnShowHeader As Boolean = True
     Public Property FillStyle As GridConstants.FillStyleBorder = GridConstants.FillStyleBorder.FILLBACKGROUND
     ''' <summary>
     ''' How a changed cell is marked: StopAllChangeEffect marks none; the others each leave out one
@@ -225,6 +225,11 @@ Public Class MultiLegMW
         Invalidate()
     End Sub
 
+    ''' <summary>Shows or hides the row of column names (the watch's header setting).</summary>
+    Public Sub ShowHeader(ByVal pblnShow As Boolean)
+        mblnShowHeader = pblnShow
+    End Sub
+
     Public Sub FillHeader()
         Invalidate(New Rectangle(0, 0, Width, HeaderHeight))
     End Sub
@@ -245,7 +250,7 @@ Public Class MultiLegMW
 
     Private ReadOnly Property HeaderHeight() As Integer
         Get
-            Return If(ShowHeader, MWRow.HEIGHT, 0)
+            Return If(mblnShowHeader, MWRow.HEIGHT, 0)
         End Get
     End Property
 
@@ -267,7 +272,7 @@ Public Class MultiLegMW
         If marrColumns Is Nothing Then Return
         Using lobjLines As New Pen(GridLinesColor)
             For lintCol As Integer = 0 To marrColumns.Length - 1
-                If ShowHeader Then
+                If mblnShowHeader Then
                     Dim lobjHeader As Rectangle = CellBounds(0, lintCol)
                     lobjHeader.Y = 0
                     Using lobjBrush As New SolidBrush(ColumnHeaderBGColor)

@@ -113,7 +113,13 @@ Partial Class frmMultiLegMW_1
 
     Friend Const DEFAULT_61_ROW_INDICATOR As String = "DEFAULT_61_ROW_INDICATOR"
 
-    Friend DEFAULT_MARKETWATCH_COLUMNS As Object
+    ''' <summary>
+    ''' The names of the watch's default columns, as the load compares them with each column's
+    ''' upper-case name; their texts are not in the tree, so each is its own name.
+    ''' </summary>
+    Friend NotInheritable Class DEFAULT_MARKETWATCH_COLUMNS
+        Public Const ltq As String = "LTQ", ltp As String = "LTP", openinterest As String = "OPENINTEREST", symbol As String = "SYMBOL", expirydate As String = "EXPIRYDATE"
+    End Class
 
     Friend Const DEPTH_REQUEST_MSG As String = "DEPTH_REQUEST_MSG"
 
@@ -299,13 +305,13 @@ Partial Class frmMultiLegMW_1
         End Get
     End Property
 
-    Friend WithEvents glblDefault_Mw_Ltp As New GUI.cmpLabel
+    Friend glblDefault_Mw_Ltp As String
 
-    Friend WithEvents glblDefault_Mw_Ltq As New GUI.cmpLabel
+    Friend glblDefault_Mw_Ltq As String
 
-    Friend WithEvents glblDefault_Mw_OPenInterest As New GUI.cmpLabel
+    Friend glblDefault_Mw_OPenInterest As String
 
-    Friend WithEvents glblDefault_Mw_Symbol As New GUI.cmpLabel
+    Friend glblDefault_Mw_Symbol As String
 
     Friend glngFOToken As Long
 

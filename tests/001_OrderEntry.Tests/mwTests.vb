@@ -10,14 +10,16 @@ Imports Xunit
 Public Class mwTests
 
     ' The requests the watch screens send: a single-leg watch showing the token and the last
-    ' price of its leg, then a row of one scrip (NIFTY future 35001, derivatives).
-    Private Shared Function MakeWatch(ByVal pstrName As String) As Integer
+    ' price of its leg, then (unless told not to) a row of one scrip (NIFTY future 35001,
+    ' derivatives).
+    Friend Shared Function MakeWatch(ByVal pstrName As String, Optional ByVal pblnWithRow As Boolean = True) As Integer
         Dim lstrReply As String = modMDI.GetDataFromServer(Constants.MarketwatchConstants.URL_ADD_ARBITRAGE_MARKET_WATCH,
             {Constants.MarketWatchBean.f_Name, Constants.MarketWatchBean.f_NoOfLegs, Constants.MarketWatchBean.f_Field4, Constants.MarketwatchConstants.PARAMNUMBEROFMARKETWATCHFIELDS,
              Constants.MarketWatchFieldBean.f_FieldId & "0", Constants.MarketWatchFieldBean.f_LegId & "0", Constants.MarketWatchFieldBean.f_FMId & "0",
              Constants.MarketWatchFieldBean.f_FieldId & "1", Constants.MarketWatchFieldBean.f_LegId & "1", Constants.MarketWatchFieldBean.f_FMId & "1", "", ""},
             {pstrName, "1", "^2^2", "2", "1", "0", "0", "3", "0", "0", "", ""})
         Dim lintId As Integer = CInt(New RecordSplitter.RecordHelper(lstrReply).getField(1, 0))
+        If Not pblnWithRow Then Return lintId
         Dim lobjValues As New List(Of String) From {"1", lintId.ToString(), "2", "2", "35001", "NIFTY", "", "FUTIDX", "", "", "", "0", "0", "", ""}
         modMDI.GetDataFromServer(Constants.MarketwatchConstants.URL_ADD_ARBITRAGE_MARKET_WATCH_TOKENS, lobjValues.Select(Function(v, i) "p" & i).ToArray(), lobjValues.ToArray())
         Return lintId
@@ -25,7 +27,7 @@ Public Class mwTests
 
     ' A buy and a sell of the scrip at one price trade on the server, whose feed sends the
     ' scrip's touchline to the sessions that asked for it.
-    Private Shared Sub Trade(ByVal pstrToken As String, ByVal pstrPrice As String)
+    Friend Shared Sub Trade(ByVal pstrToken As String, ByVal pstrPrice As String)
         For Each lstrSide As String In {Constants.General.BUY, Constants.General.SELL}
             modMDI.GetDataFromServer(Constants.OrderConstants.URL_ADD_ORDER,
                 {Constants.OrderBean.f_BuySellIndicator, Constants.OrderBean.f_Volume, Constants.OrderBean.f_Price, Constants.OrderBean.f_Token, Constants.OrderBean.f_Exchange, Constants.OrderBean.f_Market, "", ""},
@@ -94,6 +96,55 @@ Public Class mwTests
         Assert.Equal("0", lstrBefore)
         Assert.Equal("0", lstrAfterOther)
         Assert.Equal("10525", lstrAfter)
+    End Sub
+
+    ' The watch closes as the user closes it, its question answered with its first button; True
+    ' when it has closed.
+    Friend Shared Function CloseWatch(ByVal pobjMain As frmMDI, ByVal pobjWatch As Form) As Boolean
+        Dim lobjQuestion As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.Modal)
+        If lobjQuestion IsNot Nothing Then
+            ProgramRun.Buttons(lobjQuestion).First().PerformClick()
+        ElseIf pobjWatch.Visible AndAlso Not pobjWatch.IsDisposed AndAlso pobjWatch.Tag Is Nothing Then
+            pobjWatch.Tag = "closing"
+            pobjMain.BeginInvoke(New MethodInvoker(AddressOf pobjWatch.Close))
+        End If
+        Return pobjWatch.IsDisposed OrElse Not pobjWatch.Visible
+    End Function
+
+    ' A user with two saved watches, the second his default, logs in again: the login opens the
+    ' default watch (the login's records 2 and 3) with its row, and no other.
+    <Fact>
+    Public Sub TheLoginOpensTheUsersDefaultWatchWithItsRows()
+        Dim lintDefault As Integer
+        Dim lobjOpen As List(Of frmMultiLegMW_1) = Nothing
+        Dim lobjClock As Diagnostics.Stopwatch = Nothing
+        Dim lobjTexts As New List(Of String)
+        Using New ProgramRun.StandInSetup()
+            ProgramRun.LogIn("DEMO", "demo123", False,
+                Function(main, texts)
+                    MakeWatch("Futures")
+                    lintDefault = MakeWatch("Second")
+                    modMDI.GetDataFromServer(Constants.MarketwatchConstants.URL_SAVE_DEFAULT_MARKET_WATCH, {Constants.MarketwatchConstants.MARKETWATCHID, "", ""}, {lintDefault.ToString(), "", ""})
+                    Return True
+                End Function)
+            ProgramRun.LogIn("DEMO", "demo123", False,
+                Function(main, texts)
+                    If lobjClock Is Nothing Then lobjClock = Diagnostics.Stopwatch.StartNew()
+                    lobjTexts = texts
+                    If lobjOpen Is Nothing Then
+                        Dim lobjWatches As List(Of frmMultiLegMW_1) = Application.OpenForms.OfType(Of frmMultiLegMW_1)().ToList()
+                        If lobjWatches.Count = 0 OrElse lobjWatches(0).ctlMarketWatch.MaxRow = 0 Then Return lobjClock.Elapsed.TotalSeconds > 60
+                        lobjOpen = lobjWatches
+                    End If
+                    Return lobjOpen.All(Function(w) CloseWatch(main, w)) OrElse lobjClock.Elapsed.TotalSeconds > 90
+                End Function)
+        End Using
+        Assert.True(lobjOpen IsNot Nothing, "no watch with its rows opened within a minute of the login, the windows saying: " & String.Join(" # ", lobjTexts))
+        Assert.Equal(1, lobjOpen.Count)
+        Assert.Equal(lintDefault, CInt(lobjOpen(0).MarketWatchId))
+        Assert.Equal("Second", lobjOpen(0).Text)
+        Assert.Equal(1, lobjOpen(0).ctlMarketWatch.MaxRow)
+        Assert.Equal("35001", lobjOpen(0).ctlMarketWatch.GetCellData(0, 0))
     End Sub
 
 End Class

@@ -266,6 +266,7 @@ Partial Module modMDI
             gblnShowSquareOffInNetPosition = CBool(UserSettings.GetValueFromKey(gobjSQLLiteUserScreenFieldsCon, UserSettings.ShowSquareOffInNetPosition, CStr(False)))
             gblnShowCancelAllInOrderBook = CBool(UserSettings.GetValueFromKey(gobjSQLLiteUserScreenFieldsCon, UserSettings.ShowCancelAllInOrderBook, CStr(True)))
             frmMultiLegMW.SHOW_HEADER = CBool(UserSettings.GetValueFromKey(gobjSQLLiteUserScreenFieldsCon, UserSettings.ShowHeader, CStr(True)))
+            frmMultiLegMW_1.SHOW_HEADER = frmMultiLegMW.SHOW_HEADER
             frmMultiLegMW.SHOW_TITLE_BAR = CBool(UserSettings.GetValueFromKey(gobjSQLLiteUserScreenFieldsCon, UserSettings.ShowTitleBar, CStr(True)))
 
 

@@ -119,6 +119,7 @@ Public Class mwTests
         Dim lobjOpen As List(Of frmMultiLegMW_1) = Nothing
         Dim lobjClock As Diagnostics.Stopwatch = Nothing
         Dim lobjTexts As New List(Of String)
+        Dim lstrHeaderMenu As String = Nothing
         Using New ProgramRun.StandInSetup()
             ProgramRun.LogIn("DEMO", "demo123", False,
                 Function(main, texts)
@@ -135,6 +136,7 @@ Public Class mwTests
                         Dim lobjWatches As List(Of frmMultiLegMW_1) = Application.OpenForms.OfType(Of frmMultiLegMW_1)().ToList()
                         If lobjWatches.Count = 0 OrElse lobjWatches(0).ctlMarketWatch.MaxRow = 0 Then Return lobjClock.Elapsed.TotalSeconds > 60
                         lobjOpen = lobjWatches
+                        lstrHeaderMenu = lobjWatches(0).mnuHeader.Text
                     End If
                     Return lobjOpen.All(Function(w) CloseWatch(main, w)) OrElse lobjClock.Elapsed.TotalSeconds > 90
                 End Function)
@@ -145,6 +147,8 @@ Public Class mwTests
         Assert.Equal("Second", lobjOpen(0).Text)
         Assert.Equal(1, lobjOpen(0).ctlMarketWatch.MaxRow)
         Assert.Equal("35001", lobjOpen(0).ctlMarketWatch.GetCellData(0, 0))
+        ' The user's header setting (shown, unless saved hidden) reaches the watch: its menu offers to hide it.
+        Assert.Equal(frmMultiLegMW_1.HIDE_HEADER, lstrHeaderMenu)
     End Sub
 
 End Class

@@ -216,7 +216,7 @@ Partial Public Class frmListBankTransactions
             Me.objUserInput.SelectedDisplayExpiryDate = Constants.General.EMPTY
             Me.objUserInput.SelectedDisplayStrikePrice = Constants.General.EMPTY
             Me.objUserInput.SelectedOptionType = Constants.General.EMPTY
-            If CDbl(pstrExchangeId) > 0 AndAlso CDbl(pstrMarketId) > 1 AndAlso CDbl(pstrToken) > 0 Then
+            If Val(pstrExchangeId) > 0 AndAlso Val(pstrMarketId) > 1 AndAlso Val(pstrToken) > 0 Then
                 ' Assigning the IScript to a ContractBase needs the looked-up object to be a
                 ' ContractBase.
                 Dim objScript1 As ContractBase = objScript

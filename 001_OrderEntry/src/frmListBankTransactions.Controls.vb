@@ -9,7 +9,6 @@ Partial Public Class frmListBankTransactions
     Friend WithEvents btnRedraw As New GUI.cmpButton
     Friend WithEvents btnRefresh As New GUI.cmpButton
     Friend WithEvents cmbBranchIds As New GUI.cmpCombobox
-    Friend WithEvents cmbTrnsStatus As New GUI.cmpCombobox
     Friend WithEvents cmbUserIds As New GUI.cmpCombobox
     Friend WithEvents cmpCombobox3 As New GUI.cmpCombobox
     Friend WithEvents cmpLabel1 As System.Windows.Forms.Label
@@ -27,12 +26,14 @@ Partial Public Class frmListBankTransactions
     Friend WithEvents lblSortingInfo As System.Windows.Forms.Label
     Friend WithEvents lblStatus As New GUI.cmpLabel
     Friend WithEvents lblTrnsStatus As New GUI.cmpLabel
-    Friend WithEvents lvBankTrans As New InheritedList.InheritedVirtualListfast
-    Friend WithEvents lvOrders As New InheritedList.InheritedVirtualListfast
     Friend WithEvents lvTrades As New InheritedList.InheritedVirtualListfast
     Friend WithEvents lvTransaction As New InheritedList.InheritedVirtualListfast
     Friend WithEvents lvwBankScrip As New InheritedList.InheritedVirtualListfast
     Friend WithEvents lvwScrips As New InheritedList.InheritedVirtualListfast
+    Friend WithEvents msgBranchAndUserId As New GUI.cmpLabel
+    Friend WithEvents msgPendingQty As New GUI.cmpLabel
+    Friend WithEvents msgTotalQty As New GUI.cmpLabel
+    Friend WithEvents msgTotalValue As New GUI.cmpLabel
     Friend WithEvents panel10 As New GUI.cmpPanel
     Friend WithEvents panel8 As New GUI.cmpPanel
     Friend WithEvents PanelBorder1 As New GUI.cmpPanel

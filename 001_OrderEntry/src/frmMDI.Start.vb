@@ -107,6 +107,7 @@ Partial Public Class frmMDI
     ''' </summary>
     Public Sub InitializeAfterLogin(ByVal pblnHasSubUsers As Boolean, ByVal pblnExchangeRights As Boolean, ByVal pblnDownloadScripMaster As Boolean)
         gobjUtilityLoginDetails = 큕.Globals.gobjLoginDetails
+        큕.퀭.쿾큯 = gobjUtilityLoginDetails : 큕.퀭.퀚쿿 = Me
         gobjUtilityEMS = 큕.Globals.gobjEMS
         If Not pblnDownloadScripMaster Then ConnectToSQLLiteMasters()
         If pblnHasSubUsers Then InitializeAdminJunior()

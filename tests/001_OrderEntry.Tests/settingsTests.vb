@@ -228,4 +228,27 @@ Public Class settingsTests
         End Using
     End Sub
 
+    ' The payments book (the ribbon's payments) lists from the server, as it opens, the user's
+    ' bank transactions: the deposit that the administration paid into the user's account.
+    <Fact>
+    Public Sub ThePaymentsBookListsTheUsersBankTransactionFromTheServer()
+        Dim lobjRows As New List(Of String)
+        Using New ProgramRun.StandInSetup()
+            Dim lobjPlayer As New Player()
+            lobjPlayer.Step("the deposit paid into DEMO's account", Function(m) Post(Constants.UserDepositBean.SERVLET_NAME_USERDEPOSIT_ADD, Constants.UserDepositBean.f_UsBackOfficeId, "DEMO",
+                                                                                  Constants.UserDepositBean.f_Deposit, "75000").StartsWith("0|"))
+            lobjPlayer.Step("the ribbon's payments", Menu("mntPayments_Click"))
+            lobjPlayer.Step("the transaction's row in the payments book", Function(m)
+                                                                              Dim lfrmBook As frmListBankTransactions = Open(Of frmListBankTransactions)()
+                                                                              If lfrmBook Is Nothing Then Return False
+                                                                              For Each lobjItem As ListViewItem In lfrmBook.listView.Items
+                                                                                  lobjRows.Add(String.Join("|", lobjItem.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(c) c.Text)))
+                                                                              Next
+                                                                              Return lobjRows.Count > 0
+                                                                          End Function)
+            lobjPlayer.Run()
+        End Using
+        Assert.True(lobjRows.Count = 1 AndAlso lobjRows(0).StartsWith("1|DEMO|") AndAlso lobjRows(0).EndsWith("|75000.00"), String.Join(" // ", lobjRows))
+    End Sub
+
 End Class

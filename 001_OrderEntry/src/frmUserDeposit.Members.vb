@@ -25,7 +25,18 @@ Partial Public Class frmUserDeposit
 
     Friend Const GI_MSG_X_MUST_BE_LESS_THAN As String = "GI_MSG_X_MUST_BE_LESS_THAN"
 
-    Friend Shared Sub InitializeDepositControls(ByVal ParamArray args() As Object)
+    ''' <summary>
+    ''' Readies the screen once its designer's controls are made: a new screen holds no deposit (it
+    ''' adds one until Id names the deposit to edit), the server's replies go to ProcessForm, the
+    ''' segments are the session's by their ids (from 1), and the deposit categories are the
+    ''' securities and the commodities.
+    ''' </summary>
+    Private Sub InitializeDepositControls()
+        m_Id = CLng(Constants.General.ADD_MODE)
+        m_Callback = New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf ProcessForm)
+        m_arrSegments = CommonPickUpList.SEGMENTS
+        m_intBSFO = CInt(Constants.General.CTGRY_SECURITIES_VALUE)
+        m_intBSCO = CInt(Constants.General.CTGRY_COMMODITIES_VALUE)
     End Sub
 
     ''' <summary>
@@ -44,7 +55,10 @@ Partial Public Class frmUserDeposit
     Friend Shared Sub PopulateDisplay(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Shared Sub SetFontAndBackground(ByVal ParamArray args() As Object)
+    ''' <summary>The screen's font at the size given and its background in the theme's screen colour.</summary>
+    Private Shared Sub SetFontAndBackground(ByVal pobjForm As Form, ByVal pdecFontSize As Decimal)
+        pobjForm.Font = New Font(pobjForm.Font.FontFamily, CSng(pdecFontSize))
+        pobjForm.BackColor = Color.FromArgb(gintMinorR, gintMinorG, gintMinorB)
     End Sub
 
     Friend Shared TxtBackOfficeClientId As Object

@@ -185,6 +185,36 @@ Public Class settingsTests
         Assert.True(lobjRows.Count = 1 AndAlso lobjRows(0).StartsWith("1|DEMO|") AndAlso lobjRows(0).EndsWith("|250000.00"), String.Join(" // ", lobjRows))
     End Sub
 
+    ' The deposit list's Add opens the deposit window for the account asked for: a new deposit (the
+    ' account's box open to change, nothing asked of the server), its load showing no error.
+    <Fact>
+    Public Sub TheDepositListsAddOpensANewDepositOfTheAccount()
+        Dim lfrmDeposit As frmUserDeposit = Nothing
+        Using New ProgramRun.StandInSetup()
+            Dim lobjPlayer As New Player()
+            lobjPlayer.Step("the ribbon's user deposit", Menu("UserDepositToolStripMenuItem_Click"))
+            lobjPlayer.Step("the deposit list's Add for DEMO", Function(m)
+                                                                   Dim lfrmList As frmListUserDeposit = Open(Of frmListUserDeposit)()
+                                                                   If lfrmList Is Nothing Then Return False
+                                                                   lfrmList.BackOfficeId = "DEMO"
+                                                                   lfrmList.btnAdd.PerformClick()
+                                                                   Return True
+                                                               End Function)
+            lobjPlayer.Step("the deposit window", Function(m)
+                                                      lfrmDeposit = Open(Of frmUserDeposit)()
+                                                      Return lfrmDeposit IsNot Nothing
+                                                  End Function)
+            lobjPlayer.Step("a moment for a message of its load", Function(m)
+                                                                      Application.DoEvents()
+                                                                      Return True
+                                                                  End Function)
+            lobjPlayer.Run()
+            Assert.Empty(lobjPlayer.Messages)
+            Assert.True(lfrmDeposit.Id = CLng(Constants.General.ADD_MODE) AndAlso lfrmDeposit.txtAssignedUser.Enabled)
+            Assert.Equal("DEMO", lfrmDeposit.txtAssignedUser.SubUserBackOfficeId)
+        End Using
+    End Sub
+
     ' The EGR auction list asks the server for the auctions of its exchange and market when it
     ' opens, and shows the server's answer (the stand-in runs no auction).
     <Fact>

@@ -311,6 +311,7 @@ Partial Public Class frmUserSettings
             ''Changes in Depth Section
             frmMarketByPrice.ShowConciseMBP = chkShowConciseMBP.Checked
             frmMarketByPrice.HideGridLines = chkHideGridLinesInMBP.Checked
+            gblnShowFastOrderEntryPanel = chkFastOrderEntry.Checked
 
 
             TradeTickerSettings.ShowTradeTicker = chkShowTicker.Checked

@@ -254,6 +254,7 @@ Partial Class frmUserSettings
         chkDestinationGridLinesHidden.Checked = frmMarketByPrice.HideGridLines
 
         chkShowQuote.Checked = gblnShowQuote
+        chkFastOrderEntry.Checked = gblnShowFastOrderEntryPanel
 
         ' Color.FromArgb(Int32) takes a packed ARGB value. For example, -16777216 (&HFF000000) is
         ' opaque black. When the stored value is Nothing, the designer colour stays.

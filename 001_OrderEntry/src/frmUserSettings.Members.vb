@@ -548,6 +548,7 @@ Partial Public Class frmUserSettings
     Private Sub InitializeComponent()
         components = New System.ComponentModel.Container()
         chkOpenInTab = New GUI.cmpCheckbox
+        chkFastOrderEntry = New GUI.cmpCheckbox
         butOK = New GUI.cmpButton With {.Text = "OK", .Dock = DockStyle.Right}
         butCancel = New GUI.cmpButton With {.Text = "Cancel", .Dock = DockStyle.Right}
         AddHandler butCancel.Click, AddressOf btnCancel_Click

@@ -106,11 +106,12 @@ Public Class settingsTests
 
     ' The user settings (the ribbon's settings) show the user's settings; a save with the maximum
     ' order quantity left empty is caught by the window; a save of the change (the concise market
-    ' by price, the option calculator's interest rate) sets what the program reads, keeps it in the
-    ' user's settings database, and the window shows it when it opens again.
+    ' by price, fast order entry, the option calculator's interest rate) sets what the program
+    ' reads, keeps it in the user's settings database, and the window shows it when it opens again.
     <Fact>
     Public Sub AUserSettingIsSavedAndReadBack()
         Dim lobjShown As New List(Of Boolean)
+        Dim lblnFastOrderEntry As Boolean = gblnShowFastOrderEntryPanel
         Dim lintStage As Integer = 0
         Using New ProgramRun.StandInSetup()
             Dim lobjPlayer As New Player()
@@ -120,6 +121,8 @@ Public Class settingsTests
                                     If lintStage = 0 Then
                                         lobjShown.Add(lfrmSettings.chkShowConciseMbp.Checked)
                                         lfrmSettings.chkShowConciseMbp.Checked = Not lobjShown(0)
+                                        lobjShown.Add(lfrmSettings.chkFastOrderEntry.Checked = lblnFastOrderEntry)
+                                        lfrmSettings.chkFastOrderEntry.Checked = Not lblnFastOrderEntry
                                         lfrmSettings.txtInterestRate.Text = "7"
                                         lfrmSettings.txtDividendRate.Text = "1"
                                         lfrmSettings.txtOrderValue.Text = "100000"
@@ -138,21 +141,24 @@ Public Class settingsTests
                                     Return True
                                 End Function
             lobjPlayer.Step("the user settings, saved and closed", Menu("mntUserSettings_Click"))
-            Dim lstrKept As String = Nothing
+            Dim lstrKept, lstrFastKept As String
             lobjPlayer.Step("the user settings again", Function(m)
                                                            lstrKept = UserSettings.GetValueFromKey(gobjSQLLiteUserScreenFieldsCon, UserSettings.MBPConcise, "")
+                                                           lstrFastKept = UserSettings.GetValueFromKey(gobjSQLLiteUserScreenFieldsCon, UserSettings.FastOrderEntry, "")
                                                            lintStage = 3
                                                            Return Menu("mntUserSettings_Click")(m)
                                                        End Function)
             lobjPlayer.Run()
             ' Shown, not saved while the maximum quantity was empty, shown as saved when opened again.
-            Assert.Equal({False, False, True}, lobjShown.ToArray())
+            Assert.Equal({False, True, False, True}, lobjShown.ToArray())
             Assert.StartsWith(frmUserSettings.MSG_CSTM, lobjPlayer.Messages(0))
             Assert.Contains("Enter a value.", lobjPlayer.Messages(0))
             Assert.Equal(frmUserSettings.MSG_CSTM & " " & frmUserSettings.AppMsg_Settings, lobjPlayer.Messages.Last())
             Assert.True(frmMarketByPrice.ShowConciseMBP)
             Assert.Equal(7, gintIntrestRate)
             Assert.True(CBool(lstrKept))
+            Assert.Equal(Not lblnFastOrderEntry, gblnShowFastOrderEntryPanel)
+            Assert.Equal(Not lblnFastOrderEntry, CBool(lstrFastKept))
         End Using
     End Sub
 

@@ -106,11 +106,12 @@ Public Class settingsTests
 
     ' The user settings (the ribbon's settings) show the user's settings; a save with the maximum
     ' order quantity left empty is caught by the window; a save of the change (the concise market
-    ' by price, the option calculator's interest rate) sets what the program reads, keeps it in the
-    ' user's settings database, and the window shows it when it opens again.
+    ' by price, fast order entry, the option calculator's interest rate) sets what the program
+    ' reads, keeps it in the user's settings database, and the window shows it when it opens again.
     <Fact>
     Public Sub AUserSettingIsSavedAndReadBack()
         Dim lobjShown As New List(Of Boolean)
+        Dim lblnFastOrderEntry As Boolean = gblnShowFastOrderEntryPanel
         Dim lintStage As Integer = 0
         Using New ProgramRun.StandInSetup()
             Dim lobjPlayer As New Player()
@@ -120,6 +121,8 @@ Public Class settingsTests
                                     If lintStage = 0 Then
                                         lobjShown.Add(lfrmSettings.chkShowConciseMbp.Checked)
                                         lfrmSettings.chkShowConciseMbp.Checked = Not lobjShown(0)
+                                        lobjShown.Add(lfrmSettings.chkFastOrderEntry.Checked = lblnFastOrderEntry)
+                                        lfrmSettings.chkFastOrderEntry.Checked = Not lblnFastOrderEntry
                                         lfrmSettings.txtInterestRate.Text = "7"
                                         lfrmSettings.txtDividendRate.Text = "1"
                                         lfrmSettings.txtOrderValue.Text = "100000"
@@ -138,21 +141,24 @@ Public Class settingsTests
                                     Return True
                                 End Function
             lobjPlayer.Step("the user settings, saved and closed", Menu("mntUserSettings_Click"))
-            Dim lstrKept As String = Nothing
+            Dim lstrKept, lstrFastKept As String
             lobjPlayer.Step("the user settings again", Function(m)
                                                            lstrKept = UserSettings.GetValueFromKey(gobjSQLLiteUserScreenFieldsCon, UserSettings.MBPConcise, "")
+                                                           lstrFastKept = UserSettings.GetValueFromKey(gobjSQLLiteUserScreenFieldsCon, UserSettings.FastOrderEntry, "")
                                                            lintStage = 3
                                                            Return Menu("mntUserSettings_Click")(m)
                                                        End Function)
             lobjPlayer.Run()
             ' Shown, not saved while the maximum quantity was empty, shown as saved when opened again.
-            Assert.Equal({False, False, True}, lobjShown.ToArray())
+            Assert.Equal({False, True, False, True}, lobjShown.ToArray())
             Assert.StartsWith(frmUserSettings.MSG_CSTM, lobjPlayer.Messages(0))
             Assert.Contains("Enter a value.", lobjPlayer.Messages(0))
             Assert.Equal(frmUserSettings.MSG_CSTM & " " & frmUserSettings.AppMsg_Settings, lobjPlayer.Messages.Last())
             Assert.True(frmMarketByPrice.ShowConciseMBP)
             Assert.Equal(7, gintIntrestRate)
             Assert.True(CBool(lstrKept))
+            Assert.Equal(Not lblnFastOrderEntry, gblnShowFastOrderEntryPanel)
+            Assert.Equal(Not lblnFastOrderEntry, CBool(lstrFastKept))
         End Using
     End Sub
 
@@ -183,6 +189,36 @@ Public Class settingsTests
             lobjPlayer.Run()
         End Using
         Assert.True(lobjRows.Count = 1 AndAlso lobjRows(0).StartsWith("1|DEMO|") AndAlso lobjRows(0).EndsWith("|250000.00"), String.Join(" // ", lobjRows))
+    End Sub
+
+    ' The deposit list's Add opens the deposit window for the account asked for: a new deposit (the
+    ' account's box open to change, nothing asked of the server), its load showing no error.
+    <Fact>
+    Public Sub TheDepositListsAddOpensANewDepositOfTheAccount()
+        Dim lfrmDeposit As frmUserDeposit = Nothing
+        Using New ProgramRun.StandInSetup()
+            Dim lobjPlayer As New Player()
+            lobjPlayer.Step("the ribbon's user deposit", Menu("UserDepositToolStripMenuItem_Click"))
+            lobjPlayer.Step("the deposit list's Add for DEMO", Function(m)
+                                                                   Dim lfrmList As frmListUserDeposit = Open(Of frmListUserDeposit)()
+                                                                   If lfrmList Is Nothing Then Return False
+                                                                   lfrmList.BackOfficeId = "DEMO"
+                                                                   lfrmList.btnAdd.PerformClick()
+                                                                   Return True
+                                                               End Function)
+            lobjPlayer.Step("the deposit window", Function(m)
+                                                      lfrmDeposit = Open(Of frmUserDeposit)()
+                                                      Return lfrmDeposit IsNot Nothing
+                                                  End Function)
+            lobjPlayer.Step("a moment for a message of its load", Function(m)
+                                                                      Application.DoEvents()
+                                                                      Return True
+                                                                  End Function)
+            lobjPlayer.Run()
+            Assert.Empty(lobjPlayer.Messages)
+            Assert.True(lfrmDeposit.Id = CLng(Constants.General.ADD_MODE) AndAlso lfrmDeposit.txtAssignedUser.Enabled)
+            Assert.Equal("DEMO", lfrmDeposit.txtAssignedUser.SubUserBackOfficeId)
+        End Using
     End Sub
 
     ' The EGR auction list asks the server for the auctions of its exchange and market when it
@@ -226,6 +262,29 @@ Public Class settingsTests
             Assert.EndsWith(frmModifyAuction.NO_SUBUSER, lobjPlayer.Messages(0))
             Assert.EndsWith("No auction 0 runs on the exchange", lobjPlayer.Messages(1))
         End Using
+    End Sub
+
+    ' The payments book (the ribbon's payments) lists from the server, as it opens, the user's
+    ' bank transactions: the deposit that the administration paid into the user's account.
+    <Fact>
+    Public Sub ThePaymentsBookListsTheUsersBankTransactionFromTheServer()
+        Dim lobjRows As New List(Of String)
+        Using New ProgramRun.StandInSetup()
+            Dim lobjPlayer As New Player()
+            lobjPlayer.Step("the deposit paid into DEMO's account", Function(m) Post(Constants.UserDepositBean.SERVLET_NAME_USERDEPOSIT_ADD, Constants.UserDepositBean.f_UsBackOfficeId, "DEMO",
+                                                                                  Constants.UserDepositBean.f_Deposit, "75000").StartsWith("0|"))
+            lobjPlayer.Step("the ribbon's payments", Menu("mntPayments_Click"))
+            lobjPlayer.Step("the transaction's row in the payments book", Function(m)
+                                                                              Dim lfrmBook As frmListBankTransactions = Open(Of frmListBankTransactions)()
+                                                                              If lfrmBook Is Nothing Then Return False
+                                                                              For Each lobjItem As ListViewItem In lfrmBook.listView.Items
+                                                                                  lobjRows.Add(String.Join("|", lobjItem.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(c) c.Text)))
+                                                                              Next
+                                                                              Return lobjRows.Count > 0
+                                                                          End Function)
+            lobjPlayer.Run()
+        End Using
+        Assert.True(lobjRows.Count = 1 AndAlso lobjRows(0).StartsWith("1|DEMO|") AndAlso lobjRows(0).EndsWith("|75000.00"), String.Join(" // ", lobjRows))
     End Sub
 
 End Class

@@ -13,7 +13,12 @@ Partial Class MultiLegOrderEntryControl
 
     Friend Const COMMON_CONTRACT As String = "COMMON_CONTRACT"
 
-    Friend WithEvents DisclosedVolume As New GUI.cmpTextbox
+    ''' <summary>The leg's disclosed quantity: the designer's other quantity box beside the scrip.</summary>
+    Friend ReadOnly Property DisclosedVolume As GUI.cmpTextbox
+        Get
+            Return txtRQty
+        End Get
+    End Property
 
     Friend Enum enumLMMFEDealerHoliday
         HOLIDAY
@@ -67,17 +72,32 @@ Partial Class MultiLegOrderEntryControl
 
     Friend Const fZero As String = "0"
 
-    Friend WithEvents GetCombTransactionType As New GUI.cmpTextbox
+    ''' <summary>The leg's side (buy or sell).</summary>
+    Friend ReadOnly Property GetCombTransactionType As GUI.cmpCombobox
+        Get
+            Return cbobuysell
+        End Get
+    End Property
 
     Friend WithEvents GetTxtInstrumentMinQty As New GUI.cmpTextbox
 
-    Friend Function GetTxtInstrumentPortFolBrokerId() As Object
-        Return Nothing
+    ''' <summary>The client account of the leg's order: the client box of the order window that holds the leg.</summary>
+    Friend Function GetTxtInstrumentPortFolBrokerId() As LoginBackOfficeIdControl.BackOffice
+        Return CType(FindForm(), frmMultilegOrderEntryPanel).txtBackOfficeId
     End Function
 
-    Friend WithEvents GetTxtInstrumentPrice As New GUI.cmpTextbox
+    ''' <summary>The leg's price and quantity boxes.</summary>
+    Friend ReadOnly Property GetTxtInstrumentPrice As GUI.cmpTextbox
+        Get
+            Return txtrate
+        End Get
+    End Property
 
-    Friend WithEvents GetTxtInstrumentQty As New GUI.cmpTextbox
+    Friend ReadOnly Property GetTxtInstrumentQty As GUI.cmpTextbox
+        Get
+            Return txtqty
+        End Get
+    End Property
 
     Friend gStrMesUp As String = String.Empty
 
@@ -118,7 +138,11 @@ Partial Class MultiLegOrderEntryControl
 
     Friend objUserDetail As Object
 
-    Friend WithEvents Quantity As New GUI.cmpTextbox
+    Friend ReadOnly Property Quantity As GUI.cmpTextbox
+        Get
+            Return txtqty
+        End Get
+    End Property
 
     Friend Sub SendToServer(Optional ByVal p1 As Object = Nothing)
     End Sub
@@ -141,7 +165,11 @@ Partial Class MultiLegOrderEntryControl
 
     Friend WithEvents TriggerControl As New GUI.cmpTextbox
 
-    Friend WithEvents txtPrice As New GUI.cmpTextbox
+    Friend ReadOnly Property txtPrice As GUI.cmpTextbox
+        Get
+            Return txtrate
+        End Get
+    End Property
 
     Friend WithEvents txtQuantity As New GUI.cmpTextbox
 

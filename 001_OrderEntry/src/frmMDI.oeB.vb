@@ -108,23 +108,36 @@ Partial Class frmMDI
     End Function
 
     ''' <summary>
-    ''' The multi-leg order window of the side given (1 buy, 2 sell) for the legs of the scrip key,
-    ''' or of the order being changed.
+    ''' The multi-leg order window of the side given (1 buy, 2 sell) for the legs of the scrip key
+    ''' (with none, of the scrip chosen in the active market watch), or of the order being changed.
+    ''' The window gets its four legs as the login gives its own.
     ''' </summary>
     Public Sub OpenMultiLegOrder(ByVal pintOrderType As Integer, ByVal pstrScripKey As String, ByVal pobjOrderInfo As OrderEntry.DerivativesOrderInfo)
         If frmMultiLegOrderEntry Is Nothing OrElse frmMultiLegOrderEntry.IsDisposed Then
             frmMultiLegOrderEntry = New frmMultilegOrderEntryPanel
+            For lintLeg As Integer = 1 To frmMultilegOrderEntryPanel.MaxNoOfLegsMultiLeg
+                Dim lobjLeg As New MultiLegOrderEntryControl
+                lobjLeg.PopulateMarket()
+                frmMultiLegOrderEntry.pnlBase.Controls.Add(lobjLeg)
+            Next
+            ' The legs at places 4 to 1 of the panel are the window's first to fourth.
+            With frmMultiLegOrderEntry
+                .objNewUserControl = .pnlBase.Controls(4) : .objNewUserControlMLEntry = .pnlBase.Controls(3)
+                .objNewUserControlMLEntry2 = .pnlBase.Controls(2) : .objNewUserControlMLEntry3 = .pnlBase.Controls(1)
+            End With
             AddHandler frmMultiLegOrderEntry.OrderSent, AddressOf OrderSentShowBroadCastMsg
             AddOwnedForm(frmMultiLegOrderEntry)
         End If
         Dim lobjScrips As New ArrayList
         If pobjOrderInfo IsNot Nothing Then
             lobjScrips.Add(pobjOrderInfo)
-        ElseIf Not String.IsNullOrEmpty(pstrScripKey) Then
-            Dim larrKey As String() = Regex.Split(pstrScripKey, "[^0-9A-Za-z]+")
-            If larrKey.Length >= 3 AndAlso IsNumeric(larrKey(0)) Then
-                lobjScrips.Add(NewOrder(larrKey(1), larrKey(2), CLng(larrKey(0)), If(pintOrderType = 2, SELL, BUY), False))
-            End If
+        Else
+            For Each lstrKey As String In If(String.IsNullOrEmpty(pstrScripKey), SelectedScripKeys(), {pstrScripKey})
+                Dim larrKey As String() = Regex.Split(If(lstrKey, String.Empty), "[^0-9A-Za-z]+")
+                If larrKey.Length >= 3 AndAlso IsNumeric(larrKey(0)) Then
+                    lobjScrips.Add(NewOrder(larrKey(1), larrKey(2), CLng(larrKey(0)), If(pintOrderType = 2, SELL, BUY), False))
+                End If
+            Next
         End If
         If lobjScrips.Count > 0 Then frmMultiLegOrderEntry.SetDefaultScript(lobjScrips, Nothing, pintOrderType)
         frmMultiLegOrderEntry.Show()

@@ -309,7 +309,7 @@ Partial Public Class frmMultilegOrderEntryPanel
 #Region "Event Handlers"
 
     Private Sub frmMultilegOrderEntry_ControlRemoved(ByVal sender As Object, ByVal e As System.Windows.Forms.ControlEventArgs) Handles pnlBase.ControlRemoved
-        If e.Control.GetType.Name.ToUpper <> MULTILEG_ENTRY_CONTROL_ Then
+        If e.Control.GetType.Name.ToUpper = MULTILEG_ENTRY_CONTROL_ Then
             mintTotalNoLeg -= 1
             Height -= 30
             mobjTokenList.Remove(DirectCast(e.Control, MultiLegOrderEntryControl).UniqueIdentifier)

@@ -33,9 +33,6 @@ Partial Class frmMultilegOrderEntryPanel
 
     Friend Const CASH_FLOW_FORMAT As String = "CASH_FLOW_FORMAT"
 
-    Friend Sub ChangeLabeltoSubmit()
-    End Sub
-
     Friend Sub ChangeMarket()
     End Sub
 
@@ -97,10 +94,12 @@ Partial Class frmMultilegOrderEntryPanel
 
     Friend WithEvents ctrlbuyside As New LoginBackOfficeIdControl.BackOffice
 
-    Friend NotInheritable Class CurrentUser
-        Public Const HasSubUsers As String = "HasSubUsers"
-        Public Const UserType As String = "UserType"
-    End Class
+    ''' <summary>The user logged in.</summary>
+    Friend ReadOnly Property CurrentUser As Utilities.UtilitiesHelper.UtilityLoginDetails
+        Get
+            Return gobjUtilityLoginDetails
+        End Get
+    End Property
 
     Friend WithEvents DrpEx As New GUI.cmpTextbox
 
@@ -139,12 +138,13 @@ Partial Class frmMultilegOrderEntryPanel
 
     Friend Shared gblnSendSessionParameter As Boolean
 
-    Friend Function GetExchangeString(Optional ByVal p1 As Object = Nothing) As Object
-        Return Nothing
+    ''' <summary>The name of an exchange, and of a market, by its id.</summary>
+    Friend Function GetExchangeString(ByVal p1 As Object) As String
+        Return MyCurrentUserData.ClientExchangeDetail.GetExchangeString(CStr(p1))
     End Function
 
-    Friend Function GetMarketString(Optional ByVal p1 As Object = Nothing) As Object
-        Return Nothing
+    Friend Function GetMarketString(ByVal p1 As Object) As String
+        Return MyCurrentUserData.ClientExchangeDetail.GetMarketString(CStr(p1))
     End Function
 
     Friend Function GetRatebyCallingServlet(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing, Optional ByVal p4 As Object = Nothing) As Object
@@ -158,8 +158,6 @@ Partial Class frmMultilegOrderEntryPanel
     Friend glngTransactionCounter As Long
 
     Friend gobjMarketHelper As Object
-
-    Friend gobjSendReceiveMessages As Object
 
     Friend gobjUser As Object
 
@@ -232,9 +230,11 @@ Partial Class frmMultilegOrderEntryPanel
 
     Friend Const LSTT990 As String = "LSTT990"
 
-    Friend Const MaxNoOfLegsMultiLeg As String = "MaxNoOfLegsMultiLeg"
+    ''' <summary>The legs an order may have: the four the window holds.</summary>
+    Friend Const MaxNoOfLegsMultiLeg As Integer = 4
 
-    Friend MSG_OK As String = String.Empty
+    ''' <summary>What the volume and price checks return for a value that passes.</summary>
+    Friend Const MSG_OK As String = Constants.General.NOERROR
 
     Friend Const MultilegCapacityGroupError As String = "MultilegCapacityGroupError"
 
@@ -364,9 +364,10 @@ Partial Class frmMultilegOrderEntryPanel
     Friend Sub SubscribeToken(Optional ByVal p1 As Object = Nothing)
     End Sub
 
+    ''' <summary>The client box of the order: the designer's one back office box.</summary>
     Friend ReadOnly Property txtBackOfficeId As LoginBackOfficeIdControl.BackOffice
         Get
-            Return BackOfficeId
+            Return Panel1
         End Get
     End Property
 

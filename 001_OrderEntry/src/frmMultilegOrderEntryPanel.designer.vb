@@ -5,7 +5,7 @@ Partial Public Class frmMultilegOrderEntryPanel
     'It can be modified using the Windows Form Designer.  
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
-    Private Sub InitializeComponent() Handles pnlBase.ControlRemoved
+    Private Sub InitializeComponent()
 
         Me.components = New System.ComponentModel.Container()
         Me.tblOrderEntry = New System.Windows.Forms.TableLayoutPanel()

@@ -108,7 +108,7 @@ Partial Public Class frmMultilegOrderEntryPanel
     Private mstrContractDesc As String
     Private mstrStrikePrice As String
     Private SearchControl As Search.frmSearchContracts
-    Public mobjTokenList As ArrayList
+    Public mobjTokenList As New ArrayList
 #End Region
 
 #Region "Events"

@@ -986,7 +986,7 @@ namespace Constants
         public const String MTM_OVER_VALUE = "1";
         public const String MTM_OVER_VALUE_CAL = "2";
         public const String MTM_OVER_VALUE_NRML = "3";
-        public const String MULTILEG_ENTRY_CONTROL_ = "MULTILEG_ENTRY_CONTROL_";
+        public const String MULTILEG_ENTRY_CONTROL_ = "MULTILEGORDERENTRYCONTROL";
         public const String MULTI_PARTICIPANT_CHK_ENABLED = "Y";
         // The pro-client arrow of the auction order screens: shown for the user, and chosen.
         public static bool ISPROARROW_USER_ENABLED;

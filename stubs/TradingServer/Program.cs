@@ -101,6 +101,7 @@ namespace TradingServer
             AddSearchServlets();
             AddTickerNewsServlets();
             AddMarginServlets();
+            AddMultiLegServlets();
             market.Changed += Publish;
         }
 
@@ -115,6 +116,7 @@ namespace TradingServer
         partial void AddSearchServlets();
         partial void AddTickerNewsServlets();
         partial void AddMarginServlets();
+        partial void AddMultiLegServlets();
 
         public void Start(int port)
         {

@@ -295,7 +295,7 @@ Partial Public Class frmQuoteOrderEntry
     ''' </summary>
     ''' <remarks></remarks>
     Private Sub CreateBuySellEntries()
-        Dim alOrderInfo As ArrayList = GetCurrentlySelectedScript(ctlSelectAccount_order.SubUserBackOfficeId.Trim(), mintExchangeId, mintMarketId, mstrInstrumentName, mstrExpiryDate, mstrStrikePrice, mstrOptionType, mstrSymbol, mstrSeries)
+        Dim alOrderInfo As ArrayList = GetCurrentlySelectedScript(ctlSelectAccount_order.SubUserBackOfficeId.Trim(), mintSelectedExchangeID, mintSelectedMarket, mstrInstrument, mstrExpiryDate, mstrStrike, mstrOptionType, mstrSymbol, mstrSeries)
         Dim objOrderInfo As OrderEntry.OrderInfo
         Dim objCashOrderEntry As OrderEntry.CashOrderEntry
         Dim objDerivativesOrderEntry As OrderEntry.DerivativesOrderEntry
@@ -304,7 +304,7 @@ Partial Public Class frmQuoteOrderEntry
         If alOrderInfo IsNot Nothing Then
             marrBuySellEntries = New ArrayList
             For Each objOrderInfo In alOrderInfo
-                If mintMarketId = Constants.General.MKT_EQUITY_VALUE Then
+                If mintSelectedMarket = Constants.General.MKT_EQUITY_VALUE Then
                     ' The textbox text is converted implicitly to the volume. The KeyPress
                     ' handlers added on load limit what can be typed into these boxes.
                     CType(objOrderInfo, OrderEntry.CashOrderInfo).Volume = txt_totalQty.Text

@@ -17,10 +17,38 @@ Partial Class frmQuoteOrderEntry
 
     Friend WithEvents btn_trade_quote_order As New GUI.cmpButton
 
+    ''' <summary>The send of the quote from the market watch: the same as the order form's.</summary>
     Friend Sub btnMarketWatchSend_Click()
+        btnOrderFormSend_Click()
     End Sub
 
+    ''' <summary>
+    ''' The order form's send: the scrip shown is taken, the quote's buy and sell entries are made from
+    ''' the quantity, the buy and sell prices and the client typed, and they are sent by the program's
+    ''' order path; the server's reply is shown.
+    ''' </summary>
     Friend Sub btnOrderFormSend_Click()
+        SetExchangeMarket()
+        CreateBuySellEntries()
+        If marrBuySellEntries IsNot Nothing AndAlso marrBuySellEntries.Count > 0 Then SendBuySellOrders()
+    End Sub
+
+    ''' <summary>
+    ''' The designer makes the window's controls under other names than its code reads them by: the
+    ''' exchange and market lists are the two lists of its top strip (their changes set the window's
+    ''' exchange and market), the quantity, buy price and client boxes those of its order strip, the
+    ''' sell price the price box beside the scrip, the scrip the box that completes it, the contract
+    ''' the contract selector; the order button sends the quote. The strategy's own controls, which a
+    ''' manual entry hides, stay controls of their own.
+    ''' </summary>
+    Private Sub JoinDesignerControls()
+        cboExchange = cmbOrderType
+        cboMarket = cmbValidity
+        AddHandler cboExchange.SelectedIndexChanged, AddressOf cmbExchange_SelectionChanged
+        AddHandler cboMarket.SelectedIndexChanged, AddressOf cmbMarket_SelectedIndexChanged
+        chkProClient = chkProClient_quote_order
+        btnSave = New GUI.cmpButton
+        AddHandler btnBuy.Click, AddressOf btnOrderFormSend_Click
     End Sub
 
     Friend WithEvents btnSquareOff As New GUI.cmpButton
@@ -106,15 +134,29 @@ Partial Class frmQuoteOrderEntry
     Friend Sub ClearControls(Optional ByVal p1 As Object = Nothing)
     End Sub
 
-    Friend WithEvents cmb_exch_quote_order As New GUI.cmpCombobox
+    ''' <summary>The exchange and market lists.</summary>
+    Friend ReadOnly Property cmb_exch_quote_order As GUI.cmpCombobox
+        Get
+            Return cboExchange
+        End Get
+    End Property
 
-    Friend WithEvents cmb_market_quote_order As New GUI.cmpCombobox
+    Friend ReadOnly Property cmb_market_quote_order As GUI.cmpCombobox
+        Get
+            Return cboMarket
+        End Get
+    End Property
 
     Friend WithEvents cmb_regularLot_quoteOrder As New GUI.cmpCombobox
 
     Friend WithEvents cmb_symboleName_EQT_quote_order As New GUI.cmpCombobox
 
-    Friend WithEvents cmbCshSymbol As New GUI.AutoCompleteTextBox
+    ''' <summary>The scrip box.</summary>
+    Friend ReadOnly Property cmbCshSymbol As GUI.AutoCompleteTextBox
+        Get
+            Return txtMinQty
+        End Get
+    End Property
 
     Friend WithEvents cmbDrvSymbol As New GUI.cmpCombobox
 
@@ -138,7 +180,12 @@ Partial Class frmQuoteOrderEntry
 
     Friend CTL_Derivative_Contract_Selection_combo_filter As Object
 
-    Friend WithEvents ctlSelectAccount_order As New LoginBackOfficeIdControl.BackOffice
+    ''' <summary>The client box.</summary>
+    Friend ReadOnly Property ctlSelectAccount_order As LoginBackOfficeIdControl.BackOffice
+        Get
+            Return BackOfficeControl1
+        End Get
+    End Property
 
     Friend WithEvents DERIVATIVE_COMBO_SELECTED As New GUI.cmpTextbox
 
@@ -155,28 +202,54 @@ Partial Class frmQuoteOrderEntry
 
     Friend WithEvents ExpMonthTextBox As New GUI.cmpTextbox
 
+    ''' <summary>The frequencies of a quote are listed.</summary>
     Friend Sub FormLoad()
+        For lintFrequency As Int16 = 1 To 3
+            cmb_regularLot_quoteOrder.Items.Add(GetFrequecyString(lintFrequency))
+        Next
     End Sub
 
     Friend gblnIsLeanMode As Boolean
 
     Friend gblnIsTradeMode As Boolean
 
-    Friend gBusinessLogic As Object
+    ''' <summary>The session: its exchanges and scrips, its default exchange, its user and main window.</summary>
+    Friend ReadOnly Property gBusinessLogic As Utilities.BusinessLogic
+        Get
+            Return Utilities.BusinessLogic.GetInstance
+        End Get
+    End Property
 
     Friend gCommonMsg As Object
 
     Friend gConfirmKey As Object
 
-    Friend gdctOpenForms As Object() = New Object(99) {}
+    ''' <summary>The program's open windows of its own kind, by their name.</summary>
+    Friend ReadOnly Property gdctOpenForms As Hashtable
+        Get
+            Dim lobjForms As New Hashtable
+            For Each lobjForm As Form In Application.OpenForms
+                If TypeOf lobjForm Is GUI.cmpForm Then lobjForms(lobjForm.Name) = lobjForm
+            Next
+            Return lobjForms
+        End Get
+    End Property
 
     Friend gdctStratagy As New ArrayList
 
     Friend gDefaultInstitution As Object
 
-    Friend gDictionaryScripts As Object
+    Friend ReadOnly Property gDictionaryScripts As Utilities.UtilitiesHelper.UtilityScript
+        Get
+            Return gobjUtilityScript
+        End Get
+    End Property
 
-    Friend gDictionaryScriptsAsTradingSymbol As Object
+    Friend ReadOnly Property gDictionaryScriptsAsTradingSymbol As Utilities.UtilitiesHelper.UtilityScript
+        Get
+            Return gobjUtilityScript
+        End Get
+    End Property
 
     Friend gDigitsAfterDecimalPoint As Object
 
@@ -184,7 +257,11 @@ Partial Class frmQuoteOrderEntry
 
     Friend gDL2Connected As Object
 
-    Friend gExchange As Object
+    Friend ReadOnly Property gExchange As String
+        Get
+            Return gstrDefaultExchange
+        End Get
+    End Property
 
     Friend gFullScreen As Object
 
@@ -203,15 +280,31 @@ Partial Class frmQuoteOrderEntry
         Public Shared g_strZALVITROEquitiesIncludingETFs As Object
     End Class
 
-    Friend gLoginDetails As Object
+    Friend ReadOnly Property gLoginDetails As Utilities.UtilitiesHelper.UtilityLoginDetails
+        Get
+            Return gobjUtilityLoginDetails
+        End Get
+    End Property
 
-    Friend gMainForm As Object
+    Friend ReadOnly Property gMainForm As frmMDI
+        Get
+            Return gfrmMDIMain
+        End Get
+    End Property
 
     Friend gObjLeanScriptMap As Object
 
-    Friend gObjScriptKeyMap As Object
+    Friend ReadOnly Property gObjScriptKeyMap As Utilities.UtilitiesHelper.UtilityScript
+        Get
+            Return gobjUtilityScript
+        End Get
+    End Property
 
-    Friend gObjUserInfo As Object
+    Friend ReadOnly Property gObjUserInfo As Utilities.UtilitiesHelper.UtilityLoginDetails
+        Get
+            Return gobjUtilityLoginDetails
+        End Get
+    End Property
 
     Friend gOrderDetailForm As Object
 
@@ -246,15 +339,23 @@ Partial Class frmQuoteOrderEntry
 
     Friend WithEvents lblUserIDValue As New GUI.cmpLabel
 
-    Friend Shared LIMIT As String = String.Empty
+    Friend Const LIMIT As String = "LIMIT"
 
     Friend mainChild As Object
 
-    Friend mainMDI As Object
+    Friend ReadOnly Property mainMDI As frmMDI
+        Get
+            Return gfrmMDIMain
+        End Get
+    End Property
 
     Friend mstrSeparator As String = String.Empty
 
-    Friend WithEvents mucSubId As New LoginBackOfficeIdControl.BackOffice
+    Friend ReadOnly Property mucSubId As LoginBackOfficeIdControl.BackOffice
+        Get
+            Return BackOfficeControl1
+        End Get
+    End Property
 
     Friend WithEvents nudProfitDisplay As New GUI.cmpTextbox
 
@@ -265,7 +366,9 @@ Partial Class frmQuoteOrderEntry
         End Get
     End Property
 
+    ''' <summary>An entry of the quote sent: the main window is told, as of an order the window sends.</summary>
     Friend Sub OnOrderSent(ByVal pstrMessage As String, ByVal pstrBuySellIndicator As String)
+        RaiseEvent ForceFullOrderSent(pstrMessage, pstrBuySellIndicator)
     End Sub
 
     Friend Const ORDERENTRY_CAPTION As String = "ORDERENTRY_CAPTION"
@@ -280,18 +383,25 @@ Partial Class frmQuoteOrderEntry
 
     Friend WithEvents pnlStrategyDetail As New GUI.cmpPanel
 
-    Friend WithEvents pnlStrategyStrip As New GUI.cmpPanel
+    ''' <summary>The strategy's panels, which the designer does not lay out: they take no room in the window.</summary>
+    Friend WithEvents pnlStrategyStrip As New GUI.cmpPanel With {.Height = 0}
 
-    Friend WithEvents pnlTotalTradedVolume As New GUI.cmpPanel
+    Friend WithEvents pnlTotalTradedVolume As New GUI.cmpPanel With {.Height = 0}
 
-    Friend WithEvents pnlVolumeYetToBeTraded As New GUI.cmpPanel
+    Friend WithEvents pnlVolumeYetToBeTraded As New GUI.cmpPanel With {.Height = 0}
 
     Friend SaveStrategy As Object() = New Object(99) {}
 
     Friend Sub SaveStrategyDetailsValues(Optional ByVal p1 As Object = Nothing)
     End Sub
 
-    Friend Sub SetOrderEntryPrice(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
+    ''' <summary>The entry's order fields from the window, at the price given.</summary>
+    Friend Sub SetOrderEntryPrice(ByVal pobjOrder As OrderEntry.CashOrderEntry, ByVal pstrPrice As String)
+        SetCommonValues(pobjOrder, pstrPrice)
+    End Sub
+
+    Friend Sub SetOrderEntryPrice(ByVal pobjOrder As OrderEntry.DerivativesOrderEntry, ByVal pstrPrice As String)
+        SetCommonValues(pobjOrder, pstrPrice)
     End Sub
 
     Friend Sub ShowOnlyBookForStrategy(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
@@ -314,13 +424,18 @@ Partial Class frmQuoteOrderEntry
 
     Friend Const SQUARED_OFF_STATUS_ID As String = "SQUARED_OFF_STATUS_ID"
 
-    Friend Shared STARTEGY_BID As String = String.Empty
+    Friend Const STARTEGY_BID As String = "STARTEGY_BID"
 
     Friend Const STR_ZERO As String = "0"
 
     Friend WithEvents StrategyComboBox As New GUI.cmpTextbox
 
-    Friend WithEvents txt_buy_price_lmt As New GUI.cmpTextbox
+    ''' <summary>The buy price, the sell price and the quantity of the quote.</summary>
+    Friend ReadOnly Property txt_buy_price_lmt As GUI.cmpTextbox
+        Get
+            Return txtPrice
+        End Get
+    End Property
 
     Friend WithEvents txt_max_valid_qty As New GUI.cmpTextbox
 
@@ -328,11 +443,19 @@ Partial Class frmQuoteOrderEntry
 
     Friend WithEvents txt_price_diff As New GUI.cmpTextbox
 
-    Friend WithEvents txt_sell_price_lmt As New GUI.cmpTextbox
+    Friend ReadOnly Property txt_sell_price_lmt As GUI.cmpTextbox
+        Get
+            Return txtTriggerPrice
+        End Get
+    End Property
 
     Friend WithEvents txt_series_EQT_quote_order As New GUI.cmpTextbox
 
-    Friend WithEvents txt_totalQty As New GUI.cmpTextbox
+    Friend ReadOnly Property txt_totalQty As GUI.cmpTextbox
+        Get
+            Return txtQty
+        End Get
+    End Property
 
     Friend WithEvents txt_trader_name_quoteOrder As New GUI.cmpTextbox
 
@@ -352,9 +475,17 @@ Partial Class frmQuoteOrderEntry
 
     Friend WithEvents txtBuyPendingRounds As New GUI.cmpTextbox
 
-    Friend WithEvents txtCshPrice As New GUI.cmpTextbox
+    Friend ReadOnly Property txtCshPrice As GUI.cmpTextbox
+        Get
+            Return txtPrice
+        End Get
+    End Property
 
-    Friend WithEvents txtCshQty As New GUI.cmpTextbox
+    Friend ReadOnly Property txtCshQty As GUI.cmpTextbox
+        Get
+            Return txtQty
+        End Get
+    End Property
 
     Friend WithEvents txtCshSeries As New GUI.cmpTextbox
 
@@ -383,7 +514,12 @@ Partial Class frmQuoteOrderEntry
 
     Friend WithEvents txtStrategy As New GUI.cmpTextbox
 
-    Friend WithEvents ucDrvContractSelector As New ContractSelector.ContractSelector
+    ''' <summary>The contract selector.</summary>
+    Friend ReadOnly Property ucDrvContractSelector As ContractSelector.ContractSelector
+        Get
+            Return ContractSelector1
+        End Get
+    End Property
 
     Friend WithEvents UnderlyingTextBox As New GUI.cmpTextbox
 

@@ -125,12 +125,16 @@ Partial Public Class frmQuoteOrderEntry
     Dim blnIsModify As Boolean
     Dim intRound As Integer = 1
     ''' <summary>
-    ''' Win32 SetFocus returns the handle that had focus before, or zero on failure. It only takes
-    ''' effect for windows owned by the calling thread's message queue.
+    ''' Gives the focus to the program's window of the handle, as user32's SetFocus does (which
+    ''' Mono lacks).
     ''' </summary>
-    Private Declare Function SetFocus Lib "user32" Alias "SetFocus" (ByVal hWnd As IntPtr) As IntPtr
+    Private Sub SetFocus(ByVal hWnd As IntPtr)
+        Dim lobjControl As Control = Control.FromHandle(hWnd)
+        If lobjControl IsNot Nothing Then lobjControl.Focus()
+    End Sub
     Sub New()
         InitializeComponent()
+        JoinDesignerControls()
     End Sub
     ''' <summary>
     ''' RaiseEvent with no subscribers does nothing, so these events need no listener to be raised

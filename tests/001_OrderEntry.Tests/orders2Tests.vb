@@ -128,4 +128,43 @@ Public Class orders2Tests
         Assert.Contains("1001,1002", lobjMessages(0))
     End Sub
 
+    ''' <summary>Calls the main window's handler of a ribbon item, as the ribbon does.</summary>
+    Private Shared Sub Ribbon(ByVal pobjMain As frmMDI, ByVal pstrHandler As String)
+        Dim lobjHandler As Reflection.MethodInfo = GetType(frmMDI).GetMethod(pstrHandler, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public, Nothing, Type.EmptyTypes, Nothing)
+        pobjMain.BeginInvoke(New System.Action(Sub() lobjHandler.Invoke(pobjMain, Nothing)))
+    End Sub
+
+    ' The ribbon's manual quote entry: the exchange, market and scrip chosen, the quantity, buy and
+    ' sell prices and client typed and its order button pressed send the quote's buy and sell
+    ' entries as orders, and the window shows the server's reply.
+    <Fact>
+    Public Sub AQuoteSendsItsBuyAndSellOrdersAndShowsTheServersReply()
+        Dim lobjUser As New User()
+        lobjUser.Add("the ribbon's manual quote entry", Function(m)
+                                                           Masters("DROP TABLE IF EXISTS Securities; CREATE TABLE Securities (Id INTEGER, Symbol TEXT, Series TEXT, CompanyName TEXT, scriptcode INTEGER, " & Constants.NSESecurityBean.f_Token & " INTEGER, " &
+                                                               Constants.NSESecurityBean.f_BoardLotQuantity & " INTEGER, " & Constants.NSESecurityBean.f_TickSize & " INTEGER);" &
+                                                               "INSERT INTO Securities VALUES (500, 'ACME', 'EQ', 'ACME Ltd', -1, 500, 1, 5)")
+                                                           Ribbon(m, "ManualQuoteEntryToolStripMenuItem_Click")
+                                                           Return True
+                                                       End Function)
+        lobjUser.Add("the quote entry window", Function(m)
+                                                   Dim lobjWindow As frmQuoteOrderEntry = Application.OpenForms.OfType(Of frmQuoteOrderEntry)().FirstOrDefault(Function(f) f.Visible)
+                                                   If lobjWindow Is Nothing Then Return False
+                                                   Assert.True(lobjWindow.Height > 300, "the quote window's height: " & lobjWindow.Height)
+                                                   lobjWindow.cmbOrderType.Text = Constants.General.EX_NSE
+                                                   lobjWindow.cmbValidity.Text = Constants.General.MKT_EQUITY
+                                                   lobjWindow.txtMinQty.Text = "ACME"
+                                                   lobjWindow.txtQty.Text = "10"
+                                                   lobjWindow.txtPrice.Text = "101"
+                                                   lobjWindow.txtTriggerPrice.Text = "102"
+                                                   lobjWindow.BackOfficeControl1.SetTxtBackOfficeId = "DEMO"
+                                                   lobjWindow.BeginInvoke(New System.Action(AddressOf lobjWindow.btnBuy.PerformClick))
+                                                   Return True
+                                               End Function)
+        lobjUser.WaitForMessage(1)
+        Dim lobjMessages As List(Of String) = lobjUser.Run()
+        ' The buy goes first, so the sell shown has the server's second number.
+        Assert.Contains(Constants.General.SELL & " 10 @ 102 : 1002", lobjMessages(0))
+    End Sub
+
 End Class

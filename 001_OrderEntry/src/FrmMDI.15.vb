@@ -10,7 +10,7 @@ Partial Public Class frmMDI
     ''' <summary>
     ''' Lock object for EditOrder. It is held for the whole fetch-and-open sequence.
     ''' </summary>
-    Private syncEditOrder As Object
+    Private syncEditOrder As New Object
     ''' <summary>
     ''' The last pre-edit record fetched by EditOrder.
     ''' </summary>

@@ -31,7 +31,12 @@ Partial Class frmDeptOrderEntryPanel
         End Get
     End Property
 
-    Friend WithEvents cntrlLoginBackOfficeId As New LoginBackOfficeIdControl.BackOffice
+    ''' <summary>The client box of the order.</summary>
+    Friend ReadOnly Property cntrlLoginBackOfficeId As LoginBackOfficeIdControl.BackOffice
+        Get
+            Return backofficeClientCombobox
+        End Get
+    End Property
 
     ''' <summary>The dealing desk's helpers that the debt panel calls: market ids and messages.</summary>
     Friend NotInheritable Class DearlingDeskTools
@@ -88,9 +93,24 @@ Partial Class frmDeptOrderEntryPanel
 
     Friend WithEvents groupboxCoupon As New GUI.cmpTextbox
 
-    Friend Function HidePanel() As Object
-        Return Nothing
-    End Function
+    ''' <summary>
+    ''' The order checked and filled is sent (a change to the edit servlet, a new order to the order
+    ''' servlet) and the server's reply shown; once it is taken the main window is told and the panel
+    ''' hidden.
+    ''' </summary>
+    Friend Sub HidePanel()
+        Dim lobjKeys As New List(Of String), lobjValues As New List(Of String)
+        OrderEntry.OrderEntryServer.AddCommonFields(mobjDeptOrderEntry, lobjKeys, lobjValues)
+        lobjKeys.AddRange({Constants.OrderBean.f_Symbol, Constants.OrderBean.f_ExpiryDate})
+        lobjValues.AddRange({mobjDeptOrderEntry.Symbol, mobjDeptOrderEntry.ExpiryDate})
+        Dim lstrMessage As String = String.Empty
+        Dim lblnSent As Boolean = OrderEntry.OrderEntryServer.SendOrder(mobjDeptOrderEntry, lobjKeys, lobjValues, lstrMessage)
+        DearlingDeskTools.DearlingDeskTools.Show(Me, lstrMessage, Text, Text, MessageBoxIcon.Information)
+        If lblnSent Then
+            RaiseEvent ForceFullOrderSent(lstrMessage, mobjDeptOrderEntry.BuySellIndicator)
+            Hide()
+        End If
+    End Sub
 
     Friend NotInheritable Class Labels
         Public Const CouponRate As String = "CouponRate"
@@ -152,9 +172,10 @@ Partial Class frmDeptOrderEntryPanel
 
     Friend SkipForeColorOverride As Object
 
+    ''' <summary>The order's mode: a new order, or the change of one.</summary>
     Friend NotInheritable Class TradeMode
-        Public Const Add As String = "Add"
-        Public Const Edit As String = "Edit"
+        Public Const Add As Integer = OrderEntry.OrderMode.Add
+        Public Const Edit As Integer = OrderEntry.OrderMode.Modify
     End Class
 
     Friend WithEvents txtACI As New GUI.cmpTextbox

@@ -162,6 +162,7 @@ Partial Public Class frmDeptOrderEntryPanel
     ''' </summary>
     Public Sub New()
         InitializeComponent()
+        JoinDesignerControls()
     End Sub
 
 #End Region

@@ -290,11 +290,7 @@ Partial Public Class frmMDI
     Private UpdatemasterPath As String
 
     ' Objects of other front ends that this program never creates: they stay Nothing.
-    Private ObjMwGlobals As Object
     Private ScriptDetails As Object
-    Private Obtero As Object
-    Private ExchangeSpecificStartup As Object
-    Private SBGstartup As Object
     Private GetOrderEntryUserControl As Object
     Private MarketData As Object
     Private CurrentMarketWatch As Object

@@ -53,14 +53,15 @@ namespace TradingServer
         /// <summary>Exchange id, name and its markets with their segments ("market^segment^segment").</summary>
         static readonly string[][] Exchanges =
         {
-            new[] { General.EX_ZALVITRO_VALUE, General.EX_ZALVITRO, "1^1", "2^2^3", "4^2^3" },
+            new[] { General.EX_ZALVITRO_VALUE, General.EX_ZALVITRO, "1^1", "2^2^3", "4^2^3", General.MKT_DEBT_VALUE + "^1" },
             new[] { General.EX_NSE_VALUE, General.EX_NSE, "1^1", "2^2^3", "4^2^3" },
             new[] { General.EX_NCDEX_VALUE, General.EX_NCDEX, "3^2^3" },
             new[] { General.EX_NMCE_VALUE, General.EX_NMCE, "3^2^3" },
             new[] { General.EX_MCX_VALUE, General.EX_MCX, "3^2^3" },
             new[] { General.EX_DGCX_VALUE, General.EX_DGCX, "3^2^3" },
         };
-        static readonly string[] Markets = { General.MKT_EQUITY, General.MKT_DERIVATIVE, General.MKT_COMMODITIES, General.MKT_CURRENCY };
+        // Markets by id (1 to 8): ZALVITRO's debt market is the eighth.
+        static readonly string[] Markets = { General.MKT_EQUITY, General.MKT_DERIVATIVE, General.MKT_COMMODITIES, General.MKT_CURRENCY, General.MKT_EGR, General.MKT_SLB, General.MKT_OFS, General.MKT_DEBT };
         static readonly string[] Segments = { General.SGT_EQUITY, General.SGT_FUTURES, General.SGT_OPTIONS };
 
         readonly Dictionary<string, string> passwords;
@@ -89,6 +90,8 @@ namespace TradingServer
             servlets[ChangePassword.SERVLET_NAME_TRANS_PASSWORD] = r => ChangeOf(transactionPasswords, r);
             servlets["FeedBack"] = servlets["ClientWebService"] = Note;
             AddAdminServlets();
+            AddMultiLegServlets();
+            AddOrderEditServlets();
             // The servlets of the main program's other screens, one group a file.
             AddMarketWatchServlets();
             AddOrderEntryServlets();
@@ -101,10 +104,11 @@ namespace TradingServer
             AddSearchServlets();
             AddTickerNewsServlets();
             AddMarginServlets();
-            AddMultiLegServlets();
             market.Changed += Publish;
         }
 
+        partial void AddMultiLegServlets();
+        partial void AddOrderEditServlets();
         partial void AddMarketWatchServlets();
         partial void AddOrderEntryServlets();
         partial void AddBookServlets();
@@ -116,7 +120,6 @@ namespace TradingServer
         partial void AddSearchServlets();
         partial void AddTickerNewsServlets();
         partial void AddMarginServlets();
-        partial void AddMultiLegServlets();
 
         public void Start(int port)
         {

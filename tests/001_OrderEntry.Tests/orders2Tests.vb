@@ -167,4 +167,33 @@ Public Class orders2Tests
         Assert.Contains(Constants.General.SELL & " 10 @ 102 : 1002", lobjMessages(0))
     End Sub
 
+    ' The change of a debt order, as the books' modify hands its id to the main window: the order
+    ' is read from the server (its pre-edit), and the debt order window shows it, its quantity,
+    ' price and client, with the bond of the masters.
+    <Fact>
+    Public Sub ADebtOrderToChangeOpensTheDebtOrderWindowWithTheOrder()
+        Dim lobjUser As New User()
+        lobjUser.Add("a debt order and its change from the book", Function(m)
+                                                                     Masters("CREATE TABLE IF NOT EXISTS WDMContracts (WDMID INTEGER, WDMScriptCode INTEGER, WDMInstrumentName TEXT, WDMSymbol TEXT, WDMLongExpiryDate INTEGER, WDMStrikePrice INTEGER, WDMOptionType TEXT, SCSegment TEXT, " &
+                                                                         "WDMDisplayExpiryDate TEXT, WDMMarketLot INTEGER, WDMTickSize INTEGER, WDMAccruedIntrest TEXT, WDMFaceValue TEXT);" &
+                                                                         "DELETE FROM WDMContracts WHERE WDMScriptCode = 7001;" &
+                                                                         "INSERT INTO WDMContracts VALUES (7001, 7001, 'BOND', 'GOVT30', 1451606400, 0, '', 'Wholesale', '01Jan2030', 1, 1, '5', '1000')")
+                                                                     Dim lstrReply As String = modMDI.GetDataFromServer(Constants.OrderConstants.URL_ADD_ORDER,
+                                                                         {Constants.OrderBean.f_Exchange, Constants.OrderBean.f_Market, Constants.OrderBean.f_Token, Constants.OrderBean.f_Symbol, Constants.OrderBean.f_BuySellIndicator, Constants.OrderBean.f_Volume, Constants.OrderBean.f_Price, "", ""},
+                                                                         {Constants.General.EX_ZALVITRO_VALUE, Constants.General.MKT_DEBT_VALUE, "7001", "GOVT30", Constants.General.BUY, "10", "101", "", ""})
+                                                                     Dim llngOrder As Long = CLng(New RecordSplitter.RecordHelper(lstrReply).getField(0, 1))
+                                                                     m.BeginInvoke(New System.Action(Sub() m.EditOrder(llngOrder)))
+                                                                     Return True
+                                                                 End Function)
+        lobjUser.Add("the debt order window", Function(m)
+                                                  Dim lobjWindow As frmDeptOrderEntryPanel = Application.OpenForms.OfType(Of frmDeptOrderEntryPanel)().FirstOrDefault(Function(f) f.Visible)
+                                                  If lobjWindow Is Nothing Then Return False
+                                                  Assert.Equal("10", lobjWindow.txtQty.Text)
+                                                  Assert.Equal(FormatNumber(101, 4), lobjWindow.txtSpread.Text)
+                                                  Assert.Equal("DEMO", lobjWindow.backofficeClientCombobox.MyTextData)
+                                                  Return True
+                                              End Function)
+        Assert.Empty(lobjUser.Run())
+    End Sub
+
 End Class

@@ -159,7 +159,7 @@ Public Class sessionTests
         lobjUser.Run()
         Assert.True(lobjUser.Finished)
         Assert.Empty(lobjUser.Messages)
-        Assert.Equal(10, lobjRows.Count)
+        Assert.Equal(11, lobjRows.Count)
         Assert.Contains(Constants.General.EX_NSE & " " & Constants.General.MKT_DERIVATIVE & " " & Constants.General.STATUS_OPEN, lobjRows)
     End Sub
 

@@ -326,7 +326,9 @@ Partial Class frmMultilegOrderEntryPanel
         Public Shared gUserId As Object
     End Class
 
-    Friend Sub ShowFormMessage(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing, Optional ByVal p4 As Object = Nothing, Optional ByVal p5 As Object = Nothing)
+    ''' <summary>The window's message (the reason its check refuses the order), shown as its other checks show theirs.</summary>
+    Friend Sub ShowFormMessage(ByVal pobjOwner As IWin32Window, ByVal pstrText As String, ByVal pstrTitle As String, ByVal pstrHeading As String, ByVal pobjIcon As MessageBoxIcon)
+        CommonDialog.MyMessage.Show(pstrText, pstrTitle, Text, If(pobjIcon = MessageBoxIcon.Exclamation, CommonDialog.CustomDialogIcons.Warning, CommonDialog.CustomDialogIcons.Information))
     End Sub
 
     Friend SkipForeColorOverride As Boolean

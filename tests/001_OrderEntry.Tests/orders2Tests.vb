@@ -93,39 +93,63 @@ Public Class orders2Tests
         lobjWatch.Activate()
     End Sub
 
-    Private Shared Function MultiLegWindow() As frmMultilegOrderEntryPanel
-        Return Application.OpenForms.OfType(Of frmMultilegOrderEntryPanel)().FirstOrDefault(Function(f) f.Visible)
-    End Function
+    ''' <summary>
+    ''' A watch with a spread contract (token above 50000000) chosen, and the ribbon's multi-leg order.
+    ''' </summary>
+    Private Shared Sub SpreadFromWatch(ByVal pobjUser As User)
+        pobjUser.Add("the watch and the ribbon's multi-leg order", Function(m)
+                                                                      Masters("CREATE TABLE IF NOT EXISTS Contracts (NCNID INTEGER, NCNTOKEN INTEGER, NCNINSTRUMENTNAME TEXT, NCNSYMBOL TEXT, NCNEXPIRYDATE INTEGER, NCNSTRIKEPRICE INTEGER, NCNOPTIONTYPE TEXT, DisplayExpiryDate TEXT, NCNBoardLotQuantity INTEGER, NCNTickSize INTEGER, NCNName TEXT, NCNSequenceId INTEGER);" &
+                                                                          "DELETE FROM Contracts WHERE NCNTOKEN = 50000001;" &
+                                                                          "INSERT INTO Contracts VALUES (50000001, 50000001, 'FUTSTK', 'ACME', 1451606400, -1, 'XX', '26Jan2027', 50, 5, 'ACME', 1)")
+                                                                      OpenWatch(m, "2", "50000001", "ACME")
+                                                                      m.BeginInvoke(New System.Action(AddressOf m.OpenMultiLegOrder))
+                                                                      Return True
+                                                                  End Function)
+    End Sub
 
-    ' The ribbon's multi-leg order with a spread contract (token above 50000000) chosen in a watch:
-    ' the window's first two legs take the contract, buy and sell; the quantity, price and client
-    ' typed and the order button pressed send the two legs as one contract order, whose legs the
-    ' server places, and the window shows their order numbers.
-    <Fact>
-    Public Sub ATwoLegSpreadOrderGetsTheServersOrderNumbers()
-        Dim lobjUser As New User()
-        lobjUser.Add("the watch and the ribbon's multi-leg order", Function(m)
-                                                                     Masters("CREATE TABLE IF NOT EXISTS Contracts (NCNID INTEGER, NCNTOKEN INTEGER, NCNINSTRUMENTNAME TEXT, NCNSYMBOL TEXT, NCNEXPIRYDATE INTEGER, NCNSTRIKEPRICE INTEGER, NCNOPTIONTYPE TEXT, DisplayExpiryDate TEXT, NCNBoardLotQuantity INTEGER, NCNTickSize INTEGER, NCNName TEXT, NCNSequenceId INTEGER);" &
-                                                                         "DELETE FROM Contracts WHERE NCNTOKEN = 50000001;" &
-                                                                         "INSERT INTO Contracts VALUES (50000001, 50000001, 'FUTSTK', 'ACME', 1451606400, -1, 'XX', '26Jan2027', 50, 5, 'ACME', 1)")
-                                                                     OpenWatch(m, "2", "50000001", "ACME")
-                                                                     m.BeginInvoke(New System.Action(AddressOf m.OpenMultiLegOrder))
-                                                                     Return True
-                                                                 End Function)
-        lobjUser.Add("the multi-leg order window's legs", Function(m)
-                                                             Dim lobjWindow As frmMultilegOrderEntryPanel = MultiLegWindow()
+    ''' <summary>Types the quantity and each shown leg's price (the first leg's first) and the client, and presses the order button.</summary>
+    Private Shared Sub LegOrder(ByVal pobjUser As User, ByVal ParamArray parrPrices As String())
+        pobjUser.Add("the multi-leg order window's legs", Function(m)
+                                                             Dim lobjWindow As frmMultilegOrderEntryPanel = Application.OpenForms.OfType(Of frmMultilegOrderEntryPanel)().FirstOrDefault(Function(f) f.Visible)
                                                              If lobjWindow Is Nothing Then Return False
-                                                             For Each lobjLeg As MultiLegOrderEntryControl In lobjWindow.pnlBase.Controls.OfType(Of MultiLegOrderEntryControl)().Where(Function(l) l.Visible)
-                                                                 lobjLeg.Qty = "100"
-                                                                 lobjLeg.Rate = "1010"
+                                                             Dim lobjLegs = lobjWindow.pnlBase.Controls.OfType(Of MultiLegOrderEntryControl)().Where(Function(l) l.Visible).Reverse().ToList()
+                                                             For lintLeg As Integer = 0 To lobjLegs.Count - 1
+                                                                 lobjLegs(lintLeg).Qty = "100"
+                                                                 lobjLegs(lintLeg).Rate = parrPrices(lintLeg)
                                                              Next
                                                              lobjWindow.txtBackOfficeId.SetTxtBackOfficeId = "DEMO"
                                                              lobjWindow.BeginInvoke(New System.Action(AddressOf lobjWindow.btnSubmit.PerformClick))
                                                              Return True
                                                          End Function)
+    End Sub
+
+    ' The ribbon's multi-leg order with a spread contract chosen in a watch: the window's first two
+    ' legs take the contract, buy and sell; the quantity, price and client typed and the order
+    ' button pressed send the two legs as one contract order, whose legs the server places, and the
+    ' window shows their order numbers.
+    <Fact>
+    Public Sub ATwoLegSpreadOrderGetsTheServersOrderNumbers()
+        Dim lobjUser As New User()
+        SpreadFromWatch(lobjUser)
+        LegOrder(lobjUser, "1010", "1010")
         lobjUser.WaitForMessage(1)
         Dim lobjMessages As List(Of String) = lobjUser.Run()
         Assert.Contains("1001,1002", lobjMessages(0))
+    End Sub
+
+    ' A spread's legs must have the same price: the window refuses the order and sends nothing (the
+    ' order sent next takes the server's first numbers).
+    <Fact>
+    Public Sub TheSpreadsLegsOfDifferentPricesAreRefusedByTheWindow()
+        Dim lobjUser As New User()
+        SpreadFromWatch(lobjUser)
+        LegOrder(lobjUser, "1010", "1015")
+        lobjUser.WaitForMessage(1)
+        LegOrder(lobjUser, "1010", "1010")
+        lobjUser.WaitForMessage(2)
+        Dim lobjMessages As List(Of String) = lobjUser.Run()
+        Assert.Contains(frmMultilegOrderEntryPanel.LSTT1345, lobjMessages(0))
+        Assert.Contains("1001,1002", lobjMessages(1))
     End Sub
 
     ''' <summary>Calls the main window's handler of a ribbon item, as the ribbon does.</summary>

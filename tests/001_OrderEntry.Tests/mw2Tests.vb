@@ -81,7 +81,7 @@ Public Class mw2Tests
                             GetType(frmMultiLegMW_1).GetMethod("frmMultileg_KeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(lobjWatch, {lobjWatch, New KeyEventArgs(Keys.F4)})
                             ChooseInBar(main, "ACME")
                         Case 1
-                            If lobjWatch.ctlMarketWatch.MaxRow = 0 AndAlso lobjClock.Elapsed.TotalSeconds < 60 Then Return False
+                            If (lobjWatch.ctlMarketWatch.MaxRow = 0 OrElse lobjWatch.ctlMarketWatch.GetCellData(0, 0) = "") AndAlso lobjClock.Elapsed.TotalSeconds < 60 Then Return False
                             lobjSeen.Add("row " & lobjWatch.ctlMarketWatch.GetCellData(0, 0) & ", server rows " & ServerRows(lobjWatch.MarketWatchId))
                             mwTests.Trade("35001", "105.25")
                             lobjClock.Restart()

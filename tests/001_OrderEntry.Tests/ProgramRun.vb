@@ -186,4 +186,120 @@ Public NotInheritable Class ProgramRun
         Return lobjButtons
     End Function
 
+    ''' <summary>Calls a handler of the main window by name, as the ribbon's event calls it.</summary>
+    Public Shared Function Menu(ByVal pstrHandler As String) As Func(Of frmMDI, Boolean)
+        Return Function(pobjMain)
+                   GetType(frmMDI).GetMethod(pstrHandler, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic, Nothing, Type.EmptyTypes, Nothing).Invoke(pobjMain, Nothing)
+                   Return True
+               End Function
+    End Function
+
+    ''' <summary>The open window of the type, or Nothing.</summary>
+    Public Shared Function Open(Of T As Form)() As T
+        Return Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
+    End Function
+
+    ''' <summary>
+    ''' Sends a request to the server in the logged-in user's session through the program's own
+    ''' request routine (whose last two slots carry the session's key), as the user's screens do.
+    ''' </summary>
+    Public Shared Function Post(ByVal pstrServlet As String, ByVal ParamArray pstrFields() As String) As String
+        Dim lstrNames As New List(Of String), lstrValues As New List(Of String)
+        For lintIndex As Integer = 0 To pstrFields.Length - 1 Step 2
+            lstrNames.Add(pstrFields(lintIndex))
+            lstrValues.Add(pstrFields(lintIndex + 1))
+        Next
+        Return modMDI.GetDataFromServer(pstrServlet, lstrNames.Concat({"", ""}).ToArray(), lstrValues.Concat({"", ""}).ToArray())
+    End Function
+
+    ''' <summary>
+    ''' A market watch made on the server with one scrip (exchange, market, token), opened as the
+    ''' watch list opens it, its row chosen.
+    ''' </summary>
+    Public Shared Function OpenWatch(ByVal pobjMain As frmMDI, ByVal pstrMarket As String, ByVal pstrToken As String, ByVal pstrSymbol As String) As frmMultiLegMW_1
+        Dim lstrReply As String = modMDI.GetDataFromServer(Constants.MarketwatchConstants.URL_ADD_ARBITRAGE_MARKET_WATCH,
+            {Constants.MarketWatchBean.f_Name, Constants.MarketWatchBean.f_NoOfLegs, Constants.MarketWatchBean.f_Field4, Constants.MarketwatchConstants.PARAMNUMBEROFMARKETWATCHFIELDS,
+             Constants.MarketWatchFieldBean.f_FieldId & "0", Constants.MarketWatchFieldBean.f_LegId & "0", Constants.MarketWatchFieldBean.f_FMId & "0", "", ""},
+            {"Watch", "1", "^2^2", "1", "1", "0", "0", "", ""})
+        Dim lintId As Integer = CInt(New RecordSplitter.RecordHelper(lstrReply).getField(1, 0))
+        Dim lobjValues As New List(Of String) From {"1", lintId.ToString(), pstrMarket, "2", pstrToken, pstrSymbol, "", "", "", "", "", "0", "0", "", ""}
+        modMDI.GetDataFromServer(Constants.MarketwatchConstants.URL_ADD_ARBITRAGE_MARKET_WATCH_TOKENS, lobjValues.Select(Function(v, i) "p" & i).ToArray(), lobjValues.ToArray())
+        Dim lobjWatch As New frmMultiLegMW_1()
+        lobjWatch.MarketWatchId = lintId
+        lobjWatch.MdiParent = pobjMain
+        lobjWatch.Show()
+        lobjWatch.LoadMultiLegMW(lintId)
+        lobjWatch.ctlMarketWatch.CurRow = 0
+        lobjWatch.Activate()
+        Return lobjWatch
+    End Function
+
+    ''' <summary>A futures contract in the masters beside the program (ACME, token 35001, NSE derivatives).</summary>
+    Public Shared Sub AddContractToMasters()
+        Dim lobjConnection As Finisar.SQLite.SQLiteConnection = Nothing
+        Utilities.LocalDbUtility.OpenDatabase(lobjConnection, Constants.General.DATABASE_MASTERS)
+        Using lobjCommand As Finisar.SQLite.SQLiteCommand = lobjConnection.CreateCommand()
+            lobjCommand.CommandText = "CREATE TABLE IF NOT EXISTS Contracts (NCNID INTEGER, NCNTOKEN INTEGER, NCNINSTRUMENTNAME TEXT, NCNSYMBOL TEXT, NCNEXPIRYDATE INTEGER, NCNSTRIKEPRICE INTEGER, NCNOPTIONTYPE TEXT, DisplayExpiryDate TEXT, NCNBoardLotQuantity INTEGER, NCNTickSize INTEGER, NCNName TEXT, NCNSequenceId INTEGER);" &
+                "DELETE FROM Contracts WHERE NCNTOKEN = 35001;" &
+                "INSERT INTO Contracts VALUES (35001, 35001, 'FUTSTK', 'ACME', 1451606400, -1, 'XX', '26Jan2027', 50, 5, 'ACME', 1)"
+            lobjCommand.ExecuteNonQuery()
+        End Using
+        lobjConnection.Close()
+        ' The program opens the masters afresh and finds the contract.
+        If Utilities.UtilitiesHelper.UtilityScript.MastersConnection IsNot Nothing Then Utilities.UtilitiesHelper.UtilityScript.MastersConnection.Close()
+        Utilities.UtilitiesHelper.UtilityScript.MastersConnection = Nothing
+    End Sub
+
+    ''' <summary>
+    ''' Plays the user one step a tick (a step returns False to be called again, for at most a
+    ''' minute); a message box that opens meanwhile is read and closed with its first button first.
+    ''' </summary>
+    Public NotInheritable Class User
+        Public ReadOnly Messages As New List(Of String)
+        Private ReadOnly mobjSteps As New List(Of KeyValuePair(Of String, Func(Of frmMDI, Boolean)))
+        Private mstrFailure As String
+        Private mintStep As Integer
+        Private ReadOnly mobjClock As Diagnostics.Stopwatch = Diagnostics.Stopwatch.StartNew()
+
+        Public Sub Add(ByVal pstrWhat As String, ByVal pobjStep As Func(Of frmMDI, Boolean))
+            mobjSteps.Add(New KeyValuePair(Of String, Func(Of frmMDI, Boolean))(pstrWhat, pobjStep))
+        End Sub
+
+        ''' <summary>Waits until the n-th message has shown.</summary>
+        Public Sub WaitForMessage(ByVal pintCount As Integer)
+            Add("message " & pintCount, Function(m) Messages.Count >= pintCount)
+        End Sub
+
+        Private Function Tick(ByVal pobjMain As frmMDI, ByVal pobjTexts As List(Of String)) As Boolean
+            Dim lobjBox As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.Modal)
+            If lobjBox IsNot Nothing Then
+                Messages.Add(String.Join(" ", ProgramRun.Texts(lobjBox)))
+                ProgramRun.Buttons(lobjBox).First().PerformClick()
+                Return False
+            End If
+            Try
+                If mobjSteps(mintStep).Value(pobjMain) Then
+                    mintStep += 1 : mobjClock.Restart()
+                ElseIf mobjClock.Elapsed.TotalSeconds > 60 Then
+                    mstrFailure = "waited a minute for: " & mobjSteps(mintStep).Key
+                End If
+            Catch ex As Exception
+                mstrFailure = mobjSteps(mintStep).Key & ": " & ex.ToString()
+            End Try
+            If mstrFailure Is Nothing AndAlso mintStep < mobjSteps.Count Then Return False
+            For Each lobjWatch As Form In Application.OpenForms.OfType(Of frmMultiLegMW_1)().ToList()
+                lobjWatch.Dispose()
+            Next
+            Return True
+        End Function
+
+        Public Function Run() As List(Of String)
+            Using New ProgramRun.StandInSetup()
+                ProgramRun.LogIn("DEMO", "demo123", False, AddressOf Tick)
+            End Using
+            Xunit.Assert.True(mstrFailure Is Nothing, mstrFailure & " (messages: " & String.Join(" / ", Messages) & ")")
+            Return Messages
+        End Function
+    End Class
+
 End Class

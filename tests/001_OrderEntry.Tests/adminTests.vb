@@ -58,18 +58,6 @@ Public Class adminTests
         End Function
     End Class
 
-    ''' <summary>Calls a handler of the main window by name, as the ribbon's event calls it.</summary>
-    Private Shared Function Menu(ByVal pstrHandler As String) As Func(Of frmMDI, Boolean)
-        Return Function(pobjMain)
-                   GetType(frmMDI).GetMethod(pstrHandler, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic, Nothing, Type.EmptyTypes, Nothing).Invoke(pobjMain, Nothing)
-                   Return True
-               End Function
-    End Function
-
-    Private Shared Function Open(Of T As Form)() As T
-        Return Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
-    End Function
-
     ''' <summary>A control of a window by its name (a field, or the property of a WithEvents field).</summary>
     Private Shared Function Field(Of T)(ByVal pobjForm As Object, ByVal pstrName As String) As T
         Const lintAll As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
@@ -90,9 +78,9 @@ Public Class adminTests
         Dim lobjShown As New List(Of String)
         Using New ProgramRun.StandInSetup()
             Dim lobjPlayer As New Player(
-                Menu("mntClientReport_Click"),
+                ProgramRun.Menu("mntClientReport_Click"),
                 Function(m)
-                    Dim lfrmReport As ElreLio.frmreports = Open(Of ElreLio.frmreports)()
+                    Dim lfrmReport As ElreLio.frmreports = ProgramRun.Open(Of ElreLio.frmreports)()
                     If lfrmReport Is Nothing Then Return False
                     Field(Of TextBox)(lfrmReport, "txtLoginId").Text = "demo"
                     Field(Of Button)(lfrmReport, "Cmpbtnview").PerformClick()
@@ -121,15 +109,15 @@ Public Class adminTests
         File.Delete(lstrBook)
         Using New ProgramRun.StandInSetup()
             Dim lobjPlayer As New Player(
-                Menu("mntUserIpAddress_Click"),
+                ProgramRun.Menu("mntUserIpAddress_Click"),
                 Function(m)
-                    Dim lfrmList As frmListIPAddress = Open(Of frmListIPAddress)()
+                    Dim lfrmList As frmListIPAddress = ProgramRun.Open(Of frmListIPAddress)()
                     If lfrmList Is Nothing Then Return False
                     lfrmList.cmdAdd.PerformClick()
                     Return True
                 End Function,
                 Function(m)
-                    Dim lfrmMaintain As frmMaintainIPAddress = Open(Of frmMaintainIPAddress)()
+                    Dim lfrmMaintain As frmMaintainIPAddress = ProgramRun.Open(Of frmMaintainIPAddress)()
                     If lfrmMaintain Is Nothing Then Return False
                     Dim lstrBoxes As String() = {"txtIP11", "txtIP12", "txtIP13", "txtIP14", "txtIP21", "txtIP22", "txtIP23", "txtIP24", "txtUser"}
                     Dim lstrValues As String() = {"10", "1", "1", "1", "10", "1", "1", "9", "1001"}
@@ -140,11 +128,11 @@ Public Class adminTests
                     Return True
                 End Function,
                 Function(m)
-                    lobjListed = Rows(Open(Of frmListIPAddress)().ctlInheritedList)
-                    Open(Of frmListIPAddress)().Activate()
+                    lobjListed = Rows(ProgramRun.Open(Of frmListIPAddress)().ctlInheritedList)
+                    ProgramRun.Open(Of frmListIPAddress)().Activate()
                     Return True
                 End Function,
-                Menu("Export2Xls"),
+                ProgramRun.Menu("Export2Xls"),
                 Function(m) File.Exists(lstrBook))
             Dim lblnExported As Boolean
             lobjPlayer.Answer = Function(f)
@@ -176,7 +164,7 @@ Public Class adminTests
         Dim lobjWindow As Func(Of Form) = Function() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.GetType() Is pobjWindow)
         Using New ProgramRun.StandInSetup()
             Dim lobjPlayer As New Player(
-                Menu(pstrHandler),
+                ProgramRun.Menu(pstrHandler),
                 Function(m)
                     Dim lfrmAccount As Form = lobjWindow()
                     If lfrmAccount Is Nothing Then Return False
@@ -207,9 +195,9 @@ Public Class adminTests
         Dim lobjFound As List(Of String) = Nothing
         Using New ProgramRun.StandInSetup()
             Dim lobjPlayer As New Player(
-                Menu("mntRolesAndActions_Click"),
+                ProgramRun.Menu("mntRolesAndActions_Click"),
                 Function(m)
-                    Dim lfrmRoles As frmUserRoles = Open(Of frmUserRoles)()
+                    Dim lfrmRoles As frmUserRoles = ProgramRun.Open(Of frmUserRoles)()
                     If lfrmRoles Is Nothing Then Return False
                     Field(Of Button)(lfrmRoles, "btnAddRole").PerformClick()
                     Field(Of TextBox)(lfrmRoles, "txtRoleName").Text = "Dealers"
@@ -218,7 +206,7 @@ Public Class adminTests
                     Return True
                 End Function,
                 Function(m)
-                    Dim lfrmRoles As frmUserRoles = Open(Of frmUserRoles)()
+                    Dim lfrmRoles As frmUserRoles = ProgramRun.Open(Of frmUserRoles)()
                     Field(Of TextBox)(lfrmRoles, "txtRole").Text = "deal"
                     Field(Of Button)(lfrmRoles, "btnFindRoles").PerformClick()
                     lobjFound = Field(Of ListView)(lfrmRoles, "lstRoles").Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToList()
@@ -238,9 +226,9 @@ Public Class adminTests
         Dim lblnOpen As Boolean
         Using New ProgramRun.StandInSetup()
             Dim lobjPlayer As New Player(
-                Menu("mntRightsLimits_Click"),
+                ProgramRun.Menu("mntRightsLimits_Click"),
                 Function(m)
-                    lblnOpen = Open(Of frmListRightLimits)() IsNot Nothing
+                    lblnOpen = ProgramRun.Open(Of frmListRightLimits)() IsNot Nothing
                     Return True
                 End Function)
             ProgramRun.LogIn("DEMO", "demo123", False, AddressOf lobjPlayer.Tick)
@@ -256,9 +244,9 @@ Public Class adminTests
         Dim lobjFound As List(Of String) = Nothing
         Using New ProgramRun.StandInSetup()
             Dim lobjPlayer As New Player(
-                Menu("mntUserGroupLevel_Click"),
+                ProgramRun.Menu("mntUserGroupLevel_Click"),
                 Function(m)
-                    Dim lfrmGroups As frmSearchGroups = Open(Of frmSearchGroups)()
+                    Dim lfrmGroups As frmSearchGroups = ProgramRun.Open(Of frmSearchGroups)()
                     If lfrmGroups Is Nothing Then Return False
                     Field(Of TextBox)(lfrmGroups, "txtGroup").Text = "deal"
                     Field(Of Button)(lfrmGroups, "btnSearch").PerformClick()

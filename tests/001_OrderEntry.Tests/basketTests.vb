@@ -43,29 +43,12 @@ Public Class basketTests
                End Function
     End Function
 
-    Private Shared Function Menu(ByVal pstrHandler As String) As Func(Of frmMDI, Boolean)
-        Return Function(main)
-                   GetType(frmMDI).GetMethod(pstrHandler, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic, Nothing, Type.EmptyTypes, Nothing).Invoke(main, Nothing)
-                   Return True
-               End Function
-    End Function
-
     ''' <summary>Does what the user does in the open window of the type, once it is open and ready.</summary>
     Private Shared Function InWindow(Of T As Form)(ByVal pobjDo As Func(Of T, Boolean)) As Func(Of frmMDI, Boolean)
         Return Function(main)
                    Dim lobjWindow As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
                    Return lobjWindow IsNot Nothing AndAlso pobjDo(lobjWindow)
                End Function
-    End Function
-
-    ''' <summary>A request of the logged-in user's session through the program's request routine.</summary>
-    Private Shared Function Post(ByVal pstrServlet As String, ByVal ParamArray pstrFields() As String) As String
-        Dim lobjNames As New List(Of String), lobjValues As New List(Of String)
-        For lintIndex As Integer = 0 To pstrFields.Length - 1 Step 2
-            lobjNames.Add(pstrFields(lintIndex))
-            lobjValues.Add(pstrFields(lintIndex + 1))
-        Next
-        Return GetDataFromServer(pstrServlet, lobjNames.Concat({"", ""}).ToArray(), lobjValues.Concat({"", ""}).ToArray())
     End Function
 
     ''' <summary>The masters beside the program with the table made by the commands given.</summary>
@@ -87,7 +70,7 @@ Public Class basketTests
         Return Function(main)
                    For Each lstrScrip As String In parrScrips
                        For Each lstrSide As String In {Constants.General.SELL, Constants.General.BUY}
-                           Post(Constants.OrderConstants.URL_ADD_ORDER, Constants.OrderBean.f_BuySellIndicator, lstrSide, Constants.OrderBean.f_Volume, "1", Constants.OrderBean.f_Price, lstrScrip.Split(" "c)(1),
+                           ProgramRun.Post(Constants.OrderConstants.URL_ADD_ORDER, Constants.OrderBean.f_BuySellIndicator, lstrSide, Constants.OrderBean.f_Volume, "1", Constants.OrderBean.f_Price, lstrScrip.Split(" "c)(1),
                                 Constants.OrderBean.f_Token, lstrScrip.Split(" "c)(0), Constants.OrderBean.f_Exchange, Constants.General.EX_ZALVITRO, Constants.OrderBean.f_Market, Constants.General.MKT_EQUITY_VALUE)
                        Next
                    Next
@@ -118,7 +101,7 @@ Public Class basketTests
                          "INSERT INTO Securities VALUES (500, 'ACME', 'EQ', 'ACME Ltd', 500, -1); INSERT INTO Securities VALUES (501, 'BETA', 'EQ', 'BETA Ltd', 501, -1)")
             ProgramRun.LogIn("DEMO", "demo123", False, Steps(lobjWait, lobjTexts,
                 Traded("500 100", "501 50"),
-                Menu("mntCreateBasket_Click"),
+                ProgramRun.Menu("mntCreateBasket_Click"),
                 InWindow(Of frmListBasket)(Function(f)
                                                f.btnNew.PerformClick()
                                                f.txtNewBasket.Text = "TWO"
@@ -136,7 +119,7 @@ Public Class basketTests
                                                Next
                                                Return True
                                            End Function),
-                Menu("mntPlaceBasketOrder_Click"),
+                ProgramRun.Menu("mntPlaceBasketOrder_Click"),
                 InWindow(Of frmAddBasketOrders)(Function(f)
                                                     If f.cboBaskets.Items.Count = 0 Then Return False
                                                     f.cboBaskets.SelectedIndex = 0
@@ -156,7 +139,7 @@ Public Class basketTests
                                                 End Function),
                 Function(main)
                     ' The orders of the server's book, as symbol|token|side|quantity.
-                    lobjOrders = Post(Constants.OrderConstants.URL_LIST_ORDER).Split("~"c).Select(Function(r) String.Join("|", r.Split("|"c).Skip(5).Take(4))).ToList()
+                    lobjOrders = ProgramRun.Post(Constants.OrderConstants.URL_LIST_ORDER).Split("~"c).Select(Function(r) String.Join("|", r.Split("|"c).Skip(5).Take(4))).ToList()
                     Return lobjTexts.Any(Function(t) t.Contains(frmAddBasketOrders.ias_Success))
                 End Function))
         End Using
@@ -182,15 +165,15 @@ Public Class basketTests
                          "INSERT INTO NCDEXContracts VALUES (40001, 40001, 'OPTFUT', 'GUARSEED', 1451606400, 500000, 'CE', '20Apr2027', 10, 1, 'GUARSEED', 1, 1, 1)")
             ProgramRun.LogIn("DEMO", "demo123", False, Steps(lobjWait, lobjTexts,
                 Function(main)
-                    Post(Constants.OrderConstants.URL_ADD_EXERCISE, Constants.ExerciseBean.f_Token, "40001", Constants.ExerciseBean.f_Symbol, "GUARSEED",
+                    ProgramRun.Post(Constants.OrderConstants.URL_ADD_EXERCISE, Constants.ExerciseBean.f_Token, "40001", Constants.ExerciseBean.f_Symbol, "GUARSEED",
                          Constants.ExerciseBean.f_InstrumentName, "OPTFUT", Constants.ExerciseBean.f_Quantity, "10")
                     ' A watch of one leg (token and last price) with the contract's row, opened as the watch list opens it.
-                    Dim lintId As Integer = CInt(New RecordSplitter.RecordHelper(Post(Constants.MarketwatchConstants.URL_ADD_ARBITRAGE_MARKET_WATCH,
+                    Dim lintId As Integer = CInt(New RecordSplitter.RecordHelper(ProgramRun.Post(Constants.MarketwatchConstants.URL_ADD_ARBITRAGE_MARKET_WATCH,
                         Constants.MarketWatchBean.f_Name, "Options", Constants.MarketWatchBean.f_NoOfLegs, "1", Constants.MarketWatchBean.f_Field4, "^3^3", Constants.MarketwatchConstants.PARAMNUMBEROFMARKETWATCHFIELDS, "2",
                         Constants.MarketWatchFieldBean.f_FieldId & "0", "1", Constants.MarketWatchFieldBean.f_LegId & "0", "0", Constants.MarketWatchFieldBean.f_FMId & "0", "0",
                         Constants.MarketWatchFieldBean.f_FieldId & "1", "3", Constants.MarketWatchFieldBean.f_LegId & "1", "0", Constants.MarketWatchFieldBean.f_FMId & "1", "0")).getField(1, 0))
                     Dim lobjValues() As String = {"1", lintId.ToString(), "3", "3", "40001", "GUARSEED", "", "OPTFUT", "", "", "", "0", "0"}
-                    Post(Constants.MarketwatchConstants.URL_ADD_ARBITRAGE_MARKET_WATCH_TOKENS, lobjValues.SelectMany(Function(v, i) {"p" & i, v}).ToArray())
+                    ProgramRun.Post(Constants.MarketwatchConstants.URL_ADD_ARBITRAGE_MARKET_WATCH_TOKENS, lobjValues.SelectMany(Function(v, i) {"p" & i, v}).ToArray())
                     lobjWatch = New frmMultiLegMW_1() With {.MarketWatchId = lintId, .Text = "Options", .MdiParent = main}
                     lobjWatch.Show()
                     lobjWatch.LoadMultiLegMW(lintId)
@@ -198,7 +181,7 @@ Public Class basketTests
                     lobjWatch.Activate()
                     Return True
                 End Function,
-                Menu("Exercisemenuitem_Click"),
+                ProgramRun.Menu("Exercisemenuitem_Click"),
                 InWindow(Of frmExerciseNCDEX)(Function(f)
                                                   If f.ctlList.Items.Count = 0 Then Return False
                                                   lobjExercise = f
@@ -222,7 +205,7 @@ Public Class basketTests
         Dim lobjWait As New ProgramRun.Wait()
         Dim lintLocked As Integer
         Dim Lock As Func(Of frmMDI, Boolean) = Function(main)
-                                                   main.BeginInvoke(New System.Action(Sub() Menu("winLockTerminal_Click")(main)))
+                                                   main.BeginInvoke(New System.Action(Sub() ProgramRun.Menu("winLockTerminal_Click")(main)))
                                                    Return True
                                                End Function
         Dim Unlock As Func(Of frmMDI, Boolean) = InWindow(Of frmLockTerminal)(Function(f)
@@ -246,7 +229,7 @@ Public Class basketTests
         Dim lstrAddress As String = Nothing
         Using New ProgramRun.StandInSetup()
             ProgramRun.LogIn("DEMO", "demo123", False, Steps(lobjWait, New List(Of String),
-                Menu("ELRANIXStocksToolStripMenuItem_Click"),
+                ProgramRun.Menu("ELRANIXStocksToolStripMenuItem_Click"),
                 InWindow(Of frmELRANIXStocks)(Function(f)
                                                   lstrAddress = f.ctlWebBrowser.LocationURL
                                                   Return True

@@ -8,45 +8,6 @@ Imports Xunit
 ''' </summary>
 Public Class marginsTests
 
-    ''' <summary>
-    ''' Plays the user one step a tick (a step returns False to be called again, for a minute at
-    ''' most); a message box that opens meanwhile is read and closed with its first button first.
-    ''' </summary>
-    Private NotInheritable Class User
-        Public ReadOnly Messages As New List(Of String)
-        Private ReadOnly mobjSteps As New List(Of KeyValuePair(Of String, Func(Of frmMDI, Boolean)))
-        Private mintStep As Integer
-        Private mobjClock As Diagnostics.Stopwatch = Diagnostics.Stopwatch.StartNew()
-        ''' <summary>The step given up on, Nothing when all were done.</summary>
-        Public Missed As String
-
-        Public Sub Add(ByVal pstrWaitsFor As String, ByVal pobjStep As Func(Of frmMDI, Boolean))
-            mobjSteps.Add(New KeyValuePair(Of String, Func(Of frmMDI, Boolean))(pstrWaitsFor, pobjStep))
-        End Sub
-
-        Public Function Tick(ByVal pobjMain As frmMDI, ByVal pobjTexts As List(Of String)) As Boolean
-            Dim lobjBox As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.GetType().FullName = "CommonDialog.CustomDialogWindow")
-            If lobjBox IsNot Nothing Then
-                Messages.Add(String.Join(" ", ProgramRun.Texts(lobjBox)))
-                ProgramRun.Buttons(lobjBox).First().PerformClick()
-                Return False
-            End If
-            If mobjSteps(mintStep).Value(pobjMain) Then
-                mintStep += 1 : mobjClock.Restart()
-            ElseIf mobjClock.Elapsed.TotalSeconds > 60 Then
-                Missed = mobjSteps(mintStep).Key : Return True
-            End If
-            Return mintStep >= mobjSteps.Count
-        End Function
-
-        Public Sub Run()
-            Using New ProgramRun.StandInSetup()
-                ProgramRun.LogIn("DEMO", "demo123", False, AddressOf Tick)
-            End Using
-            Assert.True(Missed Is Nothing, "Waited a minute for: " & Missed & "; messages: " & String.Join(" / ", Messages))
-        End Sub
-    End Class
-
     ''' <summary>A cash order sent through the order entry's own class; its number as the server gave it.</summary>
     Private Shared Function Place(ByVal pstrExchange As String, ByVal pintToken As Integer, ByVal pstrSymbol As String, ByVal pstrQuantity As String, ByVal pstrPrice As String) As String
         Dim lobjOrder As New OrderEntry.CashOrderEntry() With {.Exchange = pstrExchange, .Token = pintToken, .Symbol = pstrSymbol,
@@ -66,7 +27,7 @@ Public Class marginsTests
     End Function
 
     ''' <summary>F10 in the main window (its key map), then the account typed and Refresh pressed in the margin window.</summary>
-    Private Shared Sub AskMargins(ByVal pobjUser As User, ByVal pstrAccount As String)
+    Private Shared Sub AskMargins(ByVal pobjUser As ProgramRun.User, ByVal pstrAccount As String)
         pobjUser.Add("F10", Function(m)
                                 m.frmMDI_KeyDown(m, New KeyEventArgs(Keys.F10))
                                 Return True
@@ -83,7 +44,7 @@ Public Class marginsTests
     ' pending quantity at its price) and, below, the scrip's.
     <Fact>
     Public Sub F10ListsTheMarginThatAnOrderTakes()
-        Dim lobjUser As New User()
+        Dim lobjUser As New ProgramRun.User()
         Dim lobjSummary, lobjDetails As List(Of Dictionary(Of String, String))
         lobjUser.Add("the order", Function(m) Place(Constants.General.EX_NSE, 2885, "RELIANCE", "10", "100") IsNot Nothing)
         AskMargins(lobjUser, "DEMO")
@@ -102,7 +63,7 @@ Public Class marginsTests
     ' when the margins come, the other when the user clicks it.
     <Fact>
     Public Sub TheSummaryRowChosenShowsItsExchangesScrips()
-        Dim lobjUser As New User()
+        Dim lobjUser As New ProgramRun.User()
         Dim lobjFirst, lobjSecond As List(Of Dictionary(Of String, String))
         lobjUser.Add("the orders", Function(m) Place(Constants.General.EX_NSE, 2885, "RELIANCE", "10", "100") IsNot Nothing AndAlso Place(Constants.General.EX_ZALVITRO, 500325, "RELIND", "5", "20") IsNot Nothing)
         AskMargins(lobjUser, "DEMO")
@@ -121,7 +82,7 @@ Public Class marginsTests
     ' The margins of an account that the server does not know come back refused, with its reason.
     <Fact>
     Public Sub TheMarginsOfAnUnknownAccountAreRefused()
-        Dim lobjUser As New User()
+        Dim lobjUser As New ProgramRun.User()
         AskMargins(lobjUser, "NOBODY")
         lobjUser.Add("the refusal", Function(m) lobjUser.Messages.Count > 0)
         lobjUser.Run()
@@ -149,7 +110,7 @@ Public Class marginsTests
     ''' The ribbon's auto order slicing (its handler), then in the slicing window an NSE equity buy
     ''' of the scrip typed, sliced by the number of messages at the price typed.
     ''' </summary>
-    Private Shared Sub Slice(ByVal pobjUser As User, ByVal pstrSymbol As String, ByVal pstrQuantity As String, ByVal pstrPrice As String, ByVal pstrMessages As String)
+    Private Shared Sub Slice(ByVal pobjUser As ProgramRun.User, ByVal pstrSymbol As String, ByVal pstrQuantity As String, ByVal pstrPrice As String, ByVal pstrMessages As String)
         pobjUser.Add("the masters", Function(m)
                                         AddSecuritiesToMasters("500 ACME", "501 ACORN")
                                         m.BeginInvoke(New System.Action(Sub() GetType(frmMDI).GetMethod("mntATSAutoOrderSlicing_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(m, Nothing)))
@@ -177,7 +138,7 @@ Public Class marginsTests
     ' of 10 at the price typed, which the order book (F3) lists.
     <Fact>
     Public Sub AnOrderSlicedIntoThreeShowsThreeOrdersInTheBook()
-        Dim lobjUser As New User()
+        Dim lobjUser As New ProgramRun.User()
         Dim lobjRows As New List(Of Dictionary(Of String, String))
         Slice(lobjUser, "ACME", "30", "100", "3")
         lobjUser.Add("three slices sent", Function(m) lobjUser.Messages.Count >= 3)
@@ -203,7 +164,7 @@ Public Class marginsTests
     ' A scrip that the masters do not hold is refused by the window itself: nothing is sliced.
     <Fact>
     Public Sub AScripThatTheMastersDoNotHoldIsNotSliced()
-        Dim lobjUser As New User()
+        Dim lobjUser As New ProgramRun.User()
         Slice(lobjUser, "NOSUCH", "30", "100", "3")
         lobjUser.Add("the refusal", Function(m) lobjUser.Messages.Count > 0)
         lobjUser.Run()

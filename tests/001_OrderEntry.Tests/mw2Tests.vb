@@ -8,21 +8,6 @@ Imports Xunit
 ''' </summary>
 Public Class mw2Tests
 
-    ' A futures contract in the masters beside the program (ACME, token 35001, NSE derivatives).
-    Private Shared Sub AddContractToMasters()
-        Dim lobjConnection As Finisar.SQLite.SQLiteConnection = Nothing
-        Utilities.LocalDbUtility.OpenDatabase(lobjConnection, Constants.General.DATABASE_MASTERS)
-        Using lobjCommand As Finisar.SQLite.SQLiteCommand = lobjConnection.CreateCommand()
-            lobjCommand.CommandText = "CREATE TABLE IF NOT EXISTS Contracts (NCNID INTEGER, NCNTOKEN INTEGER, NCNINSTRUMENTNAME TEXT, NCNSYMBOL TEXT, NCNEXPIRYDATE INTEGER, NCNSTRIKEPRICE INTEGER, NCNOPTIONTYPE TEXT, DisplayExpiryDate TEXT, NCNBoardLotQuantity INTEGER, NCNTickSize INTEGER, NCNName TEXT, NCNSequenceId INTEGER);" &
-                "DELETE FROM Contracts WHERE NCNTOKEN = 35001;" &
-                "INSERT INTO Contracts VALUES (35001, 35001, 'FUTSTK', 'ACME', 1451606400, -1, 'XX', '26Jan2027', 50, 5, 'ACME', 1)"
-            lobjCommand.ExecuteNonQuery()
-        End Using
-        lobjConnection.Close()
-        If Utilities.UtilitiesHelper.UtilityScript.MastersConnection IsNot Nothing Then Utilities.UtilitiesHelper.UtilityScript.MastersConnection.Close()
-        Utilities.UtilitiesHelper.UtilityScript.MastersConnection = Nothing
-    End Sub
-
     ' One order of 50 of the scrip 35001 on the server.
     Private Shared Sub Order(ByVal pstrSide As String, ByVal pstrPrice As String)
         modMDI.GetDataFromServer(Constants.OrderConstants.URL_ADD_ORDER,
@@ -75,7 +60,7 @@ Public Class mw2Tests
                     Dim lobjQuestion As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.Modal)
                     Select Case lintStep
                         Case 0
-                            AddContractToMasters()
+                            ProgramRun.AddContractToMasters()
                             lobjWatch = OpenWatch(main, mwTests.MakeWatch("Futures", False))
                             lintStep = 1
                             GetType(frmMultiLegMW_1).GetMethod("frmMultileg_KeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(lobjWatch, {lobjWatch, New KeyEventArgs(Keys.F4)})

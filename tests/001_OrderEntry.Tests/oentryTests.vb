@@ -36,14 +36,6 @@ Public Class oentryTests
         End Function
     End Class
 
-    ''' <summary>Calls the main window's handler of a menu item, as the ribbon does.</summary>
-    Private Shared Function Menu(ByVal pstrHandler As String) As Func(Of frmMDI, Boolean)
-        Return Function(m)
-                   GetType(frmMDI).GetMethod(pstrHandler, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public, Nothing, Type.EmptyTypes, Nothing).Invoke(m, Nothing)
-                   Return True
-               End Function
-    End Function
-
     ''' <summary>The cash order row of the open order window.</summary>
     Private Shared Function CashRow() As OrderEntry.BuySellCashControl
         Dim lobjWindow As frmFloatingOrder = Application.OpenForms.OfType(Of frmFloatingOrder)().FirstOrDefault(Function(f) f.Visible)
@@ -105,25 +97,10 @@ Public Class oentryTests
     ''' <summary>A futures contract in the masters beside the program (token 35001, lot 50).</summary>
     Private Shared Function AddContract() As Func(Of frmMDI, Boolean)
         Return Function(m)
-                   AddContractToMasters()
+                   ProgramRun.AddContractToMasters()
                    Return True
                End Function
     End Function
-
-    Private Shared Sub AddContractToMasters()
-        Dim lobjConnection As Finisar.SQLite.SQLiteConnection = Nothing
-        Utilities.LocalDbUtility.OpenDatabase(lobjConnection, Constants.General.DATABASE_MASTERS)
-        Using lobjCommand As Finisar.SQLite.SQLiteCommand = lobjConnection.CreateCommand()
-            lobjCommand.CommandText = "CREATE TABLE IF NOT EXISTS Contracts (NCNID INTEGER, NCNTOKEN INTEGER, NCNINSTRUMENTNAME TEXT, NCNSYMBOL TEXT, NCNEXPIRYDATE INTEGER, NCNSTRIKEPRICE INTEGER, NCNOPTIONTYPE TEXT, DisplayExpiryDate TEXT, NCNBoardLotQuantity INTEGER, NCNTickSize INTEGER, NCNName TEXT, NCNSequenceId INTEGER);" &
-                "DELETE FROM Contracts WHERE NCNTOKEN = 35001;" &
-                "INSERT INTO Contracts VALUES (35001, 35001, 'FUTSTK', 'ACME', 1451606400, -1, 'XX', '26Jan2027', 50, 5, 'ACME', 1)"
-            lobjCommand.ExecuteNonQuery()
-        End Using
-        lobjConnection.Close()
-        ' The program opens the masters afresh and finds the contract.
-        If Utilities.UtilitiesHelper.UtilityScript.MastersConnection IsNot Nothing Then Utilities.UtilitiesHelper.UtilityScript.MastersConnection.Close()
-        Utilities.UtilitiesHelper.UtilityScript.MastersConnection = Nothing
-    End Sub
 
     ''' <summary>
     ''' Opens the order window in edit mode on the order the server numbered, as the order book's
@@ -166,7 +143,7 @@ Public Class oentryTests
     <Fact>
     Public Sub ABuyOrderForTwoScripsIsAcceptedWithTheServersOrderNumbers()
         Dim lobjUser As New User()
-        lobjUser.Steps.AddRange({Menu("mntBuy_Click"), CashOrder("ACME", "10", "101.5"), lobjUser.Shown(1), CashOrder("ZENITH", "5", "20"), lobjUser.Shown(2)})
+        lobjUser.Steps.AddRange({ProgramRun.Menu("mntBuy_Click"), CashOrder("ACME", "10", "101.5"), lobjUser.Shown(1), CashOrder("ZENITH", "5", "20"), lobjUser.Shown(2)})
         Dim lobjMessages As List(Of String) = Run(lobjUser)
         Assert.Equal(2, lobjMessages.Count)
         Assert.Contains(Constants.General.BUY & " 10 @ 101.5 : 1001", lobjMessages(0))
@@ -178,7 +155,7 @@ Public Class oentryTests
     <Fact>
     Public Sub AZeroQuantityIsRefusedByTheFormsOwnCheck()
         Dim lobjUser As New User()
-        lobjUser.Steps.AddRange({Menu("mntBuy_Click"), CashOrder("ACME", "0", "100"), lobjUser.Shown(1), CashOrder("ACME", "10", "100"), lobjUser.Shown(2)})
+        lobjUser.Steps.AddRange({ProgramRun.Menu("mntBuy_Click"), CashOrder("ACME", "0", "100"), lobjUser.Shown(1), CashOrder("ACME", "10", "100"), lobjUser.Shown(2)})
         Dim lobjMessages As List(Of String) = Run(lobjUser)
         Assert.Contains(Constants.General.QUANTITY_ZERO_MSG, lobjMessages(0))
         Assert.Contains(": 1001", lobjMessages(1))
@@ -189,7 +166,7 @@ Public Class oentryTests
     <Fact>
     Public Sub TheRowRefusesADisclosedQuantityAboveTheQuantityAndSendsAMarketOrderWithoutPrice()
         Dim lobjUser As New User()
-        lobjUser.Steps.AddRange({Menu("mntBuy_Click"), CashOrder("ACME", "10", "100", pstrDisclosed:="20"), lobjUser.Shown(1),
+        lobjUser.Steps.AddRange({ProgramRun.Menu("mntBuy_Click"), CashOrder("ACME", "10", "100", pstrDisclosed:="20"), lobjUser.Shown(1),
                                  CashOrder("ACME", "10", "100", Constants.General.ORDER_TYPE_MKT), lobjUser.Shown(2)})
         Dim lobjMessages As List(Of String) = Run(lobjUser)
         Assert.Contains(Constants.General.QUANTITY_GREATER_MSG, lobjMessages(0))
@@ -201,7 +178,7 @@ Public Class oentryTests
     <Fact>
     Public Sub TheServersRefusalOfALimitOrderWithoutPriceOrAWrongTriggerIsShown()
         Dim lobjUser As New User()
-        lobjUser.Steps.AddRange({Menu("mntBuy_Click"), CashOrder("ACME", "10", ""), lobjUser.Shown(1),
+        lobjUser.Steps.AddRange({ProgramRun.Menu("mntBuy_Click"), CashOrder("ACME", "10", ""), lobjUser.Shown(1),
                                  CashOrder("ACME", "10", "100", Constants.General.ORDER_TYPE_SL, "105"), lobjUser.Shown(2),
                                  CashOrder("ACME", "10", "100", Constants.General.ORDER_TYPE_SL, "95"), lobjUser.Shown(3)})
         Dim lobjMessages As List(Of String) = Run(lobjUser)
@@ -215,7 +192,7 @@ Public Class oentryTests
     <Fact>
     Public Sub AFuturesBuyOrderIsAcceptedWithTheServersOrderNumber()
         Dim lobjUser As New User()
-        lobjUser.Steps.AddRange({AddContract(), Menu("mntBuyFNO_Click"), FuturesOrder("ACME", "50", "1010"), lobjUser.Shown(1)})
+        lobjUser.Steps.AddRange({AddContract(), ProgramRun.Menu("mntBuyFNO_Click"), FuturesOrder("ACME", "50", "1010"), lobjUser.Shown(1)})
         Dim lobjMessages As List(Of String) = Run(lobjUser)
         Assert.Contains(": 1001", lobjMessages(0))
     End Sub
@@ -225,7 +202,7 @@ Public Class oentryTests
     <Fact>
     Public Sub AnOrderModifiedFromTheOrderBookIsChangedOnTheServer()
         Dim lobjUser As New User()
-        lobjUser.Steps.AddRange({Menu("mntBuy_Click"), CashOrder("ACME", "10", "100"), lobjUser.Shown(1), ModifyCashOrder("1001", "20", "99"), lobjUser.Shown(2)})
+        lobjUser.Steps.AddRange({ProgramRun.Menu("mntBuy_Click"), CashOrder("ACME", "10", "100"), lobjUser.Shown(1), ModifyCashOrder("1001", "20", "99"), lobjUser.Shown(2)})
         Dim lobjMessages As List(Of String) = Run(lobjUser)
         Assert.Contains(": 1001", lobjMessages(0))
         Assert.Contains(Constants.General.BUY & " 20 @ 99 : 1001", lobjMessages(1))
@@ -236,7 +213,7 @@ Public Class oentryTests
     <Fact>
     Public Sub AChangeToZeroQuantityOrOfAnUnknownOrderIsRefused()
         Dim lobjUser As New User()
-        lobjUser.Steps.AddRange({Menu("mntBuy_Click"), CashOrder("ACME", "10", "100"), lobjUser.Shown(1), ModifyCashOrder("1001", "0", "100"), lobjUser.Shown(2),
+        lobjUser.Steps.AddRange({ProgramRun.Menu("mntBuy_Click"), CashOrder("ACME", "10", "100"), lobjUser.Shown(1), ModifyCashOrder("1001", "0", "100"), lobjUser.Shown(2),
                                  ModifyCashOrder("999", "20", "100"), lobjUser.Shown(3)})
         Dim lobjMessages As List(Of String) = Run(lobjUser)
         Assert.Contains(Constants.General.QUANTITY_ZERO_MSG, lobjMessages(1))
@@ -248,7 +225,7 @@ Public Class oentryTests
     <Fact>
     Public Sub APriceThatIsNoNumberOrAnOrderWithoutClientIsRefusedByTheRow()
         Dim lobjUser As New User()
-        lobjUser.Steps.AddRange({Menu("mntBuy_Click"), CashOrder("ACME", "10", "1O0"), lobjUser.Shown(1),
+        lobjUser.Steps.AddRange({ProgramRun.Menu("mntBuy_Click"), CashOrder("ACME", "10", "1O0"), lobjUser.Shown(1),
                                  CashOrder("ACME", "10", "100", pstrClient:=""), lobjUser.Shown(2), CashOrder("ACME", "10", "100"), lobjUser.Shown(3)})
         Dim lobjMessages As List(Of String) = Run(lobjUser)
         Assert.Contains(Constants.General.PRICE_ZERO_MSG, lobjMessages(0))

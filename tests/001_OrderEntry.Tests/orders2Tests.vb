@@ -7,58 +7,6 @@ Imports Xunit
 ''' </summary>
 Public Class orders2Tests
 
-    ''' <summary>
-    ''' Plays the user one step a tick (a step returns False to be called again, for at most a
-    ''' minute); a message box that opens meanwhile is read and closed with its first button first.
-    ''' </summary>
-    Private NotInheritable Class User
-        Public ReadOnly Messages As New List(Of String)
-        Private ReadOnly mobjSteps As New List(Of KeyValuePair(Of String, Func(Of frmMDI, Boolean)))
-        Private mstrFailure As String
-        Private mintStep As Integer
-        Private ReadOnly mobjClock As Diagnostics.Stopwatch = Diagnostics.Stopwatch.StartNew()
-
-        Public Sub Add(ByVal pstrWhat As String, ByVal pobjStep As Func(Of frmMDI, Boolean))
-            mobjSteps.Add(New KeyValuePair(Of String, Func(Of frmMDI, Boolean))(pstrWhat, pobjStep))
-        End Sub
-
-        ''' <summary>Waits until the n-th message has shown.</summary>
-        Public Sub WaitForMessage(ByVal pintCount As Integer)
-            Add("message " & pintCount, Function(m) Messages.Count >= pintCount)
-        End Sub
-
-        Private Function Tick(ByVal pobjMain As frmMDI, ByVal pobjTexts As List(Of String)) As Boolean
-            Dim lobjBox As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.Modal)
-            If lobjBox IsNot Nothing Then
-                Messages.Add(String.Join(" ", ProgramRun.Texts(lobjBox)))
-                ProgramRun.Buttons(lobjBox).First().PerformClick()
-                Return False
-            End If
-            Try
-                If mobjSteps(mintStep).Value(pobjMain) Then
-                    mintStep += 1 : mobjClock.Restart()
-                ElseIf mobjClock.Elapsed.TotalSeconds > 60 Then
-                    mstrFailure = "waited a minute for: " & mobjSteps(mintStep).Key
-                End If
-            Catch ex As Exception
-                mstrFailure = mobjSteps(mintStep).Key & ": " & ex.ToString()
-            End Try
-            If mstrFailure Is Nothing AndAlso mintStep < mobjSteps.Count Then Return False
-            For Each lobjWatch As Form In Application.OpenForms.OfType(Of frmMultiLegMW_1)().ToList()
-                lobjWatch.Dispose()
-            Next
-            Return True
-        End Function
-
-        Public Function Run() As List(Of String)
-            Using New ProgramRun.StandInSetup()
-                ProgramRun.LogIn("DEMO", "demo123", False, AddressOf Tick)
-            End Using
-            Assert.True(mstrFailure Is Nothing, mstrFailure & " (messages: " & String.Join(" / ", Messages) & ")")
-            Return Messages
-        End Function
-    End Class
-
     ''' <summary>Runs SQL on the masters beside the program.</summary>
     Private Shared Sub Masters(ByVal pstrSql As String)
         Dim lobjConnection As Finisar.SQLite.SQLiteConnection = Nothing
@@ -73,42 +21,21 @@ Public Class orders2Tests
     End Sub
 
     ''' <summary>
-    ''' A market watch made on the server with one scrip (market, token, symbol) of NSE, opened as
-    ''' the watch list opens it, its row chosen.
-    ''' </summary>
-    Private Shared Sub OpenWatch(ByVal pobjMain As frmMDI, ByVal pstrMarket As String, ByVal pstrToken As String, ByVal pstrSymbol As String)
-        Dim lstrReply As String = modMDI.GetDataFromServer(Constants.MarketwatchConstants.URL_ADD_ARBITRAGE_MARKET_WATCH,
-            {Constants.MarketWatchBean.f_Name, Constants.MarketWatchBean.f_NoOfLegs, Constants.MarketWatchBean.f_Field4, Constants.MarketwatchConstants.PARAMNUMBEROFMARKETWATCHFIELDS,
-             Constants.MarketWatchFieldBean.f_FieldId & "0", Constants.MarketWatchFieldBean.f_LegId & "0", Constants.MarketWatchFieldBean.f_FMId & "0", "", ""},
-            {"Legs", "1", "^2^2", "1", "1", "0", "0", "", ""})
-        Dim lintId As Integer = CInt(New RecordSplitter.RecordHelper(lstrReply).getField(1, 0))
-        Dim lobjValues As New List(Of String) From {"1", lintId.ToString(), pstrMarket, "2", pstrToken, pstrSymbol, "", "", "", "", "", "0", "0", "", ""}
-        modMDI.GetDataFromServer(Constants.MarketwatchConstants.URL_ADD_ARBITRAGE_MARKET_WATCH_TOKENS, lobjValues.Select(Function(v, i) "p" & i).ToArray(), lobjValues.ToArray())
-        Dim lobjWatch As New frmMultiLegMW_1()
-        lobjWatch.MarketWatchId = lintId
-        lobjWatch.MdiParent = pobjMain
-        lobjWatch.Show()
-        lobjWatch.LoadMultiLegMW(lintId)
-        lobjWatch.ctlMarketWatch.CurRow = 0
-        lobjWatch.Activate()
-    End Sub
-
-    ''' <summary>
     ''' A watch with a spread contract (token above 50000000) chosen, and the ribbon's multi-leg order.
     ''' </summary>
-    Private Shared Sub SpreadFromWatch(ByVal pobjUser As User)
+    Private Shared Sub SpreadFromWatch(ByVal pobjUser As ProgramRun.User)
         pobjUser.Add("the watch and the ribbon's multi-leg order", Function(m)
                                                                       Masters("CREATE TABLE IF NOT EXISTS Contracts (NCNID INTEGER, NCNTOKEN INTEGER, NCNINSTRUMENTNAME TEXT, NCNSYMBOL TEXT, NCNEXPIRYDATE INTEGER, NCNSTRIKEPRICE INTEGER, NCNOPTIONTYPE TEXT, DisplayExpiryDate TEXT, NCNBoardLotQuantity INTEGER, NCNTickSize INTEGER, NCNName TEXT, NCNSequenceId INTEGER);" &
                                                                           "DELETE FROM Contracts WHERE NCNTOKEN = 50000001;" &
                                                                           "INSERT INTO Contracts VALUES (50000001, 50000001, 'FUTSTK', 'ACME', 1451606400, -1, 'XX', '26Jan2027', 50, 5, 'ACME', 1)")
-                                                                      OpenWatch(m, "2", "50000001", "ACME")
+                                                                      ProgramRun.OpenWatch(m, "2", "50000001", "ACME")
                                                                       m.BeginInvoke(New System.Action(AddressOf m.OpenMultiLegOrder))
                                                                       Return True
                                                                   End Function)
     End Sub
 
     ''' <summary>Types the quantity and each shown leg's price (the first leg's first) and the client, and presses the order button.</summary>
-    Private Shared Sub LegOrder(ByVal pobjUser As User, ByVal ParamArray parrPrices As String())
+    Private Shared Sub LegOrder(ByVal pobjUser As ProgramRun.User, ByVal ParamArray parrPrices As String())
         pobjUser.Add("the multi-leg order window's legs", Function(m)
                                                              Dim lobjWindow As frmMultilegOrderEntryPanel = Application.OpenForms.OfType(Of frmMultilegOrderEntryPanel)().FirstOrDefault(Function(f) f.Visible)
                                                              If lobjWindow Is Nothing Then Return False
@@ -129,7 +56,7 @@ Public Class orders2Tests
     ' window shows their order numbers.
     <Fact>
     Public Sub ATwoLegSpreadOrderGetsTheServersOrderNumbers()
-        Dim lobjUser As New User()
+        Dim lobjUser As New ProgramRun.User()
         SpreadFromWatch(lobjUser)
         LegOrder(lobjUser, "1010", "1010")
         lobjUser.WaitForMessage(1)
@@ -141,7 +68,7 @@ Public Class orders2Tests
     ' order sent next takes the server's first numbers).
     <Fact>
     Public Sub TheSpreadsLegsOfDifferentPricesAreRefusedByTheWindow()
-        Dim lobjUser As New User()
+        Dim lobjUser As New ProgramRun.User()
         SpreadFromWatch(lobjUser)
         LegOrder(lobjUser, "1010", "1015")
         lobjUser.WaitForMessage(1)
@@ -163,7 +90,7 @@ Public Class orders2Tests
     ' entries as orders, and the window shows the server's reply.
     <Fact>
     Public Sub AQuoteSendsItsBuyAndSellOrdersAndShowsTheServersReply()
-        Dim lobjUser As New User()
+        Dim lobjUser As New ProgramRun.User()
         lobjUser.Add("the ribbon's manual quote entry", Function(m)
                                                            Masters("DROP TABLE IF EXISTS Securities; CREATE TABLE Securities (Id INTEGER, Symbol TEXT, Series TEXT, CompanyName TEXT, scriptcode INTEGER, " & Constants.NSESecurityBean.f_Token & " INTEGER, " &
                                                                Constants.NSESecurityBean.f_BoardLotQuantity & " INTEGER, " & Constants.NSESecurityBean.f_TickSize & " INTEGER);" &
@@ -196,7 +123,7 @@ Public Class orders2Tests
     ' price and client, with the bond of the masters.
     <Fact>
     Public Sub ADebtOrderToChangeOpensTheDebtOrderWindowWithTheOrder()
-        Dim lobjUser As New User()
+        Dim lobjUser As New ProgramRun.User()
         lobjUser.Add("a debt order and its change from the book", Function(m)
                                                                      Masters("CREATE TABLE IF NOT EXISTS WDMContracts (WDMID INTEGER, WDMScriptCode INTEGER, WDMInstrumentName TEXT, WDMSymbol TEXT, WDMLongExpiryDate INTEGER, WDMStrikePrice INTEGER, WDMOptionType TEXT, SCSegment TEXT, " &
                                                                          "WDMDisplayExpiryDate TEXT, WDMMarketLot INTEGER, WDMTickSize INTEGER, WDMAccruedIntrest TEXT, WDMFaceValue TEXT);" &

@@ -79,31 +79,6 @@ Public Class settingsTests
         End Sub
     End Class
 
-    ''' <summary>Calls a handler of the main window by name, as the ribbon's event calls it.</summary>
-    Private Shared Function Menu(ByVal pstrHandler As String) As Func(Of frmMDI, Boolean)
-        Return Function(pobjMain)
-                   GetType(frmMDI).GetMethod(pstrHandler, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic, Nothing, Type.EmptyTypes, Nothing).Invoke(pobjMain, Nothing)
-                   Return True
-               End Function
-    End Function
-
-    Private Shared Function Open(Of T As Form)() As T
-        Return Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
-    End Function
-
-    ''' <summary>
-    ''' Sends a request to the server in the logged-in user's session through the program's own
-    ''' request routine (whose last two slots carry the session's key), as the administration does.
-    ''' </summary>
-    Private Shared Function Post(ByVal pstrServlet As String, ByVal ParamArray pstrFields() As String) As String
-        Dim lstrNames As New List(Of String), lstrValues As New List(Of String)
-        For lintIndex As Integer = 0 To pstrFields.Length - 1 Step 2
-            lstrNames.Add(pstrFields(lintIndex))
-            lstrValues.Add(pstrFields(lintIndex + 1))
-        Next
-        Return GetDataFromServer(pstrServlet, lstrNames.Concat({"", ""}).ToArray(), lstrValues.Concat({"", ""}).ToArray())
-    End Function
-
     ' The user settings (the ribbon's settings) show the user's settings; a save with the maximum
     ' order quantity left empty is caught by the window; a save of the change (the concise market
     ' by price, fast order entry, the option calculator's interest rate) sets what the program
@@ -140,13 +115,13 @@ Public Class settingsTests
                                     End If
                                     Return True
                                 End Function
-            lobjPlayer.Step("the user settings, saved and closed", Menu("mntUserSettings_Click"))
+            lobjPlayer.Step("the user settings, saved and closed", ProgramRun.Menu("mntUserSettings_Click"))
             Dim lstrKept, lstrFastKept As String
             lobjPlayer.Step("the user settings again", Function(m)
                                                            lstrKept = UserSettings.GetValueFromKey(gobjSQLLiteUserScreenFieldsCon, UserSettings.MBPConcise, "")
                                                            lstrFastKept = UserSettings.GetValueFromKey(gobjSQLLiteUserScreenFieldsCon, UserSettings.FastOrderEntry, "")
                                                            lintStage = 3
-                                                           Return Menu("mntUserSettings_Click")(m)
+                                                           Return ProgramRun.Menu("mntUserSettings_Click")(m)
                                                        End Function)
             lobjPlayer.Run()
             ' Shown, not saved while the maximum quantity was empty, shown as saved when opened again.
@@ -169,18 +144,18 @@ Public Class settingsTests
         Dim lobjRows As New List(Of String)
         Using New ProgramRun.StandInSetup()
             Dim lobjPlayer As New Player()
-            lobjPlayer.Step("the deposit added for DEMO", Function(m) Post(Constants.UserDepositBean.SERVLET_NAME_USERDEPOSIT_ADD, Constants.UserDepositBean.f_UsBackOfficeId, "DEMO",
+            lobjPlayer.Step("the deposit added for DEMO", Function(m) ProgramRun.Post(Constants.UserDepositBean.SERVLET_NAME_USERDEPOSIT_ADD, Constants.UserDepositBean.f_UsBackOfficeId, "DEMO",
                                                                          Constants.UserDepositBean.f_Deposit, "250000").StartsWith("0|"))
-            lobjPlayer.Step("the ribbon's user deposit", Menu("UserDepositToolStripMenuItem_Click"))
+            lobjPlayer.Step("the ribbon's user deposit", ProgramRun.Menu("UserDepositToolStripMenuItem_Click"))
             lobjPlayer.Step("the deposit list, found for DEMO", Function(m)
-                                                                    Dim lfrmList As frmListUserDeposit = Open(Of frmListUserDeposit)()
+                                                                    Dim lfrmList As frmListUserDeposit = ProgramRun.Open(Of frmListUserDeposit)()
                                                                     If lfrmList Is Nothing Then Return False
                                                                     lfrmList.BackOfficeId = "DEMO"
                                                                     lfrmList.btnFind.PerformClick()
                                                                     Return True
                                                                 End Function)
             lobjPlayer.Step("the deposit's row in the list", Function(m)
-                                                                 Dim lfrmList As frmListUserDeposit = Open(Of frmListUserDeposit)()
+                                                                 Dim lfrmList As frmListUserDeposit = ProgramRun.Open(Of frmListUserDeposit)()
                                                                  For Each lobjItem As ListViewItem In lfrmList.ctlInheritedList.Items
                                                                      lobjRows.Add(String.Join("|", lobjItem.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(c) c.Text)))
                                                                  Next
@@ -198,16 +173,16 @@ Public Class settingsTests
         Dim lfrmDeposit As frmUserDeposit = Nothing
         Using New ProgramRun.StandInSetup()
             Dim lobjPlayer As New Player()
-            lobjPlayer.Step("the ribbon's user deposit", Menu("UserDepositToolStripMenuItem_Click"))
+            lobjPlayer.Step("the ribbon's user deposit", ProgramRun.Menu("UserDepositToolStripMenuItem_Click"))
             lobjPlayer.Step("the deposit list's Add for DEMO", Function(m)
-                                                                   Dim lfrmList As frmListUserDeposit = Open(Of frmListUserDeposit)()
+                                                                   Dim lfrmList As frmListUserDeposit = ProgramRun.Open(Of frmListUserDeposit)()
                                                                    If lfrmList Is Nothing Then Return False
                                                                    lfrmList.BackOfficeId = "DEMO"
                                                                    lfrmList.btnAdd.PerformClick()
                                                                    Return True
                                                                End Function)
             lobjPlayer.Step("the deposit window", Function(m)
-                                                      lfrmDeposit = Open(Of frmUserDeposit)()
+                                                      lfrmDeposit = ProgramRun.Open(Of frmUserDeposit)()
                                                       Return lfrmDeposit IsNot Nothing
                                                   End Function)
             lobjPlayer.Step("a moment for a message of its load", Function(m)
@@ -227,8 +202,8 @@ Public Class settingsTests
     Public Sub TheAuctionListShowsTheServersAnswerForItsExchangeAndMarket()
         Using New ProgramRun.StandInSetup()
             Dim lobjPlayer As New Player()
-            lobjPlayer.Step("the ribbon's EGR auctions", Menu("EGROrderMatching_Click"))
-            lobjPlayer.Step("the server's answer over the auction list", Function(m) Open(Of frmListBSEEGRAuction)() IsNot Nothing AndAlso lobjPlayer.Messages.Count > 0)
+            lobjPlayer.Step("the ribbon's EGR auctions", ProgramRun.Menu("EGROrderMatching_Click"))
+            lobjPlayer.Step("the server's answer over the auction list", Function(m) ProgramRun.Open(Of frmListBSEEGRAuction)() IsNot Nothing AndAlso lobjPlayer.Messages.Count > 0)
             lobjPlayer.Run()
             Assert.Contains(lobjPlayer.Messages, Function(t) t.Contains("No auction runs on exchange " & Constants.General.EX_ZALVITRO_VALUE & ", market " & Constants.General.MKT_EGR_VALUE))
         End Using
@@ -240,9 +215,9 @@ Public Class settingsTests
     Public Sub TheAuctionOrderWindowSendsTheOfferAndCatchesAnEmptyAccount()
         Using New ProgramRun.StandInSetup()
             Dim lobjPlayer As New Player()
-            lobjPlayer.Step("the ribbon's NSE auctions", Menu("NSEOrderMatching_Click"))
+            lobjPlayer.Step("the ribbon's NSE auctions", ProgramRun.Menu("NSEOrderMatching_Click"))
             lobjPlayer.Step("the auction order window, saved with no account", Function(m)
-                                                                                       Dim lfrmAuction As frmModifyAuction = Open(Of frmModifyAuction)()
+                                                                                       Dim lfrmAuction As frmModifyAuction = ProgramRun.Open(Of frmModifyAuction)()
                                                                                        If lfrmAuction Is Nothing Then Return False
                                                                                        lfrmAuction.txtQtyDisplay.Text = "5"
                                                                                        lfrmAuction.txtPriceDisplay.Text = "101"
@@ -251,7 +226,7 @@ Public Class settingsTests
                                                                                    End Function)
             lobjPlayer.Step("the window's message on the empty account", Function(m) lobjPlayer.Messages.Count > 0)
             lobjPlayer.Step("the offer saved with the account", Function(m)
-                                                                    Dim lfrmAuction As frmModifyAuction = Open(Of frmModifyAuction)()
+                                                                    Dim lfrmAuction As frmModifyAuction = ProgramRun.Open(Of frmModifyAuction)()
                                                                     lfrmAuction.ctlBackOfficeId.SetTxtBackOfficeId = "DEMO"
                                                                     lfrmAuction.btnSave.PerformClick()
                                                                     Return True
@@ -271,11 +246,11 @@ Public Class settingsTests
         Dim lobjRows As New List(Of String)
         Using New ProgramRun.StandInSetup()
             Dim lobjPlayer As New Player()
-            lobjPlayer.Step("the deposit paid into DEMO's account", Function(m) Post(Constants.UserDepositBean.SERVLET_NAME_USERDEPOSIT_ADD, Constants.UserDepositBean.f_UsBackOfficeId, "DEMO",
+            lobjPlayer.Step("the deposit paid into DEMO's account", Function(m) ProgramRun.Post(Constants.UserDepositBean.SERVLET_NAME_USERDEPOSIT_ADD, Constants.UserDepositBean.f_UsBackOfficeId, "DEMO",
                                                                                   Constants.UserDepositBean.f_Deposit, "75000").StartsWith("0|"))
-            lobjPlayer.Step("the ribbon's payments", Menu("mntPayments_Click"))
+            lobjPlayer.Step("the ribbon's payments", ProgramRun.Menu("mntPayments_Click"))
             lobjPlayer.Step("the transaction's row in the payments book", Function(m)
-                                                                              Dim lfrmBook As frmListBankTransactions = Open(Of frmListBankTransactions)()
+                                                                              Dim lfrmBook As frmListBankTransactions = ProgramRun.Open(Of frmListBankTransactions)()
                                                                               If lfrmBook Is Nothing Then Return False
                                                                               For Each lobjItem As ListViewItem In lfrmBook.listView.Items
                                                                                   lobjRows.Add(String.Join("|", lobjItem.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(c) c.Text)))

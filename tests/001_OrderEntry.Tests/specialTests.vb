@@ -40,41 +40,15 @@ Public Class specialTests
                End Function
     End Function
 
-    ''' <summary>Calls the main window's handler of a menu event, as the ribbon does.</summary>
-    Private Shared Function Menu(ByVal pstrHandler As String) As Func(Of frmMDI, Boolean)
-        Return Function(main)
-                   GetType(frmMDI).GetMethod(pstrHandler, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic, Nothing, Type.EmptyTypes, Nothing).Invoke(main, Nothing)
-                   Return True
-               End Function
-    End Function
-
-    ''' <summary>The open window of the type, or Nothing.</summary>
-    Private Shared Function Open(Of T As Form)() As T
-        Return Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
-    End Function
-
-    ''' <summary>
-    ''' Sends a request to the server in the logged-in user's session through the program's own
-    ''' request routine (whose last two slots carry the session's key), as the user's other screens do.
-    ''' </summary>
-    Private Shared Function Post(ByVal pstrServlet As String, ByVal ParamArray pstrFields() As String) As String
-        Dim lstrNames As New List(Of String), lstrValues As New List(Of String)
-        For lintIndex As Integer = 0 To pstrFields.Length - 1 Step 2
-            lstrNames.Add(pstrFields(lintIndex))
-            lstrValues.Add(pstrFields(lintIndex + 1))
-        Next
-        Return GetDataFromServer(pstrServlet, lstrNames.Concat({"", ""}).ToArray(), lstrValues.Concat({"", ""}).ToArray())
-    End Function
-
     ' Bulk upload: two orders typed into the sheet are sent in one upload; the server places both
     ' and its answer, shown to the user, names its order numbers.
     <Fact>
     Public Sub ABulkUploadPlacesEveryOrderOfTheSheet()
         Using New ProgramRun.StandInSetup()
             Dim lobjTexts As List(Of String) = ProgramRun.LogIn("DEMO", "demo123", False, Steps(
-                Menu("mntUploadBulkOrder_Click"),
+                ProgramRun.Menu("mntUploadBulkOrder_Click"),
                 Function(main)
-                    Dim lobjSheet As frmUploadBulkOrders = Open(Of frmUploadBulkOrders)()
+                    Dim lobjSheet As frmUploadBulkOrders = ProgramRun.Open(Of frmUploadBulkOrders)()
                     If lobjSheet Is Nothing Then Return False
                     lobjSheet.grdOrders.Rows.Add("NSE", "1", "22", "ACC", "BUY", "10", "100.50", "DEMO")
                     lobjSheet.grdOrders.Rows.Add("NSE", "1", "22", "ACC", "SELL", "4", "100.50", "DEMO")
@@ -82,7 +56,7 @@ Public Class specialTests
                     Return True
                 End Function))
             Assert.Contains(lobjTexts, Function(t) t.Contains("2 orders placed: 1001, 1002"))
-            Assert.Contains("6|4", Post(Constants.OrderConstants.URL_LIST_ORDER).Split("~"c).Select(Function(r) String.Join("|", r.Split("|"c).Skip(9).Take(2))))
+            Assert.Contains("6|4", ProgramRun.Post(Constants.OrderConstants.URL_LIST_ORDER).Split("~"c).Select(Function(r) String.Join("|", r.Split("|"c).Skip(9).Take(2))))
         End Using
     End Sub
 
@@ -103,15 +77,15 @@ Public Class specialTests
         Dim lobjWait As New ProgramRun.Wait()
         Using New ProgramRun.StandInSetup()
             ProgramRun.LogIn("DEMO", "demo123", False, Steps(
-                Menu("OFS_Clicked"),
+                ProgramRun.Menu("OFS_Clicked"),
                 Function(main)
-                    Dim lobjBid As frmOFS = Open(Of frmOFS)()
+                    Dim lobjBid As frmOFS = ProgramRun.Open(Of frmOFS)()
                     If lobjBid Is Nothing Then Return False
                     lobjBid.btnCancel.PerformClick()
                     Return True
                 End Function,
-                Function(main) Open(Of frmOFS)() Is Nothing,
-                Menu("OFS_Clicked"),
+                Function(main) ProgramRun.Open(Of frmOFS)() Is Nothing,
+                ProgramRun.Menu("OFS_Clicked"),
                 AllOpen(lobjWait, GetType(frmOFS))))
         End Using
         lobjWait.Check()
@@ -124,8 +98,8 @@ Public Class specialTests
         Dim lobjWait As New ProgramRun.Wait()
         Using New ProgramRun.StandInSetup()
             ProgramRun.LogIn("DEMO", "demo123", False, Steps(
-                Menu("ELRANIXStocksToolStripMenuItem_Click"),
-                Menu("mnuMySLBMktData_Click"),
+                ProgramRun.Menu("ELRANIXStocksToolStripMenuItem_Click"),
+                ProgramRun.Menu("mnuMySLBMktData_Click"),
                 AllOpen(lobjWait, GetType(frmELRANIXStocks), GetType(frmSLBMarketData))))
         End Using
         lobjWait.Check()
@@ -139,13 +113,13 @@ Public Class specialTests
         Using New ProgramRun.StandInSetup()
             ProgramRun.LogIn("DEMO", "demo123", False, Steps(
                 Function(main)
-                    Post(Constants.OrderConstants.URL_UPLOAD_BULK_ORDERS, Constants.OrderConstants.PARAMBULKORDERMODE, Constants.OrderConstants.PARAMBULKORDERMODEUPLOAD,
+                    ProgramRun.Post(Constants.OrderConstants.URL_UPLOAD_BULK_ORDERS, Constants.OrderConstants.PARAMBULKORDERMODE, Constants.OrderConstants.PARAMBULKORDERMODEUPLOAD,
                          Constants.OrderConstants.PARAMBULKORDERFILEDATA, "NSE,1,22,ACC,BUY,10,100" & vbLf & "NSE,1,22,ACC,SELL,4,99")
                     Return True
                 End Function,
-                Menu("mntMessageLog_click"),
+                ProgramRun.Menu("mntMessageLog_click"),
                 Function(main)
-                    Dim lobjLog As frmListActivityLog = Open(Of frmListActivityLog)()
+                    Dim lobjLog As frmListActivityLog = ProgramRun.Open(Of frmListActivityLog)()
                     If lobjLog Is Nothing OrElse lobjLog.ctlList.Items.Count = 0 Then Return False
                     For Each lobjItem As ListViewItem In lobjLog.ctlList.Items
                         lobjRows.Add(String.Join("|", lobjItem.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(s) s.Text)))

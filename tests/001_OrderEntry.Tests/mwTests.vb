@@ -134,7 +134,7 @@ Public Class mwTests
                     lobjTexts = texts
                     If lobjOpen Is Nothing Then
                         Dim lobjWatches As List(Of frmMultiLegMW_1) = Application.OpenForms.OfType(Of frmMultiLegMW_1)().ToList()
-                        If lobjWatches.Count = 0 OrElse lobjWatches(0).ctlMarketWatch.MaxRow = 0 Then Return lobjClock.Elapsed.TotalSeconds > 60
+                        If lobjWatches.Count = 0 OrElse lobjWatches(0).ctlMarketWatch.MaxRow = 0 OrElse lobjWatches(0).ctlMarketWatch.GetCellData(0, 0) = "" Then Return lobjClock.Elapsed.TotalSeconds > 60
                         lobjOpen = lobjWatches
                         lstrHeaderMenu = lobjWatches(0).mnuHeader.Text
                     End If

@@ -392,6 +392,7 @@ Public Class MyContractFieldController
             mobjContractColl.Add(New ContractField(1, 8, "SequenceId", "WDMScriptCode"))
             mobjContractColl.Add(New ContractField(1, 8, "Numerator", "-999"))
             mobjContractColl.Add(New ContractField(1, 8, "Denominator", "-999"))
+            mobjContractColl.Add(New ContractField(1, 8, "Standard", "WDMStandard"))
 
             '******WDM address mapping
             mobjContractColl.Add(New ContractField(1, 9, "TableName", "WDMContractsT0"))
@@ -414,6 +415,7 @@ Public Class MyContractFieldController
             mobjContractColl.Add(New ContractField(1, 9, "SequenceId", "WDMScriptCode"))
             mobjContractColl.Add(New ContractField(1, 9, "Numerator", "-999"))
             mobjContractColl.Add(New ContractField(1, 9, "Denominator", "-999"))
+            mobjContractColl.Add(New ContractField(1, 9, "Standard", "WDMStandard"))
 
 
             'ITP Changes

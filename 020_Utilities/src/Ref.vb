@@ -29,6 +29,7 @@ Imports System.Runtime.Serialization
     Dim mstrSeries As String
     Dim mstrNumerator As String
     Dim mstrDenominator As String
+    Dim mstrStandard As String
 
     Dim mstrExchangeId As String
     Dim mstrMarketId As String
@@ -302,6 +303,17 @@ Imports System.Runtime.Serialization
         Set(ByVal Value As String)
             ' Same as Numerator: the value is stored as given, Nothing included.
             mstrDenominator = Value
+        End Set
+    End Property
+    Public Property Standard() As String
+        Get
+            Return mstrStandard
+        End Get
+        Set(ByVal Value As String)
+            If Value Is Nothing = True Then
+                Value = ""
+            End If
+            mstrStandard = Value.Trim
         End Set
     End Property
 End Class

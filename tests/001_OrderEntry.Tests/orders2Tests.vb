@@ -193,15 +193,14 @@ Public Class orders2Tests
 
     ' The change of a debt order, as the books' modify hands its id to the main window: the order
     ' is read from the server (its pre-edit), and the debt order window shows it, its quantity,
-    ' price and client, with the bond of the masters.
+    ' price and client, with the bond of the masters; its deal sends the new quantity, and the
+    ' server's book holds it.
     <Fact>
-    Public Sub ADebtOrderToChangeOpensTheDebtOrderWindowWithTheOrder()
+    Public Sub ADebtOrderChangedInTheDebtOrderWindowIsChangedOnTheServer()
         Dim lobjUser As New User()
         lobjUser.Add("a debt order and its change from the book", Function(m)
-                                                                     Masters("CREATE TABLE IF NOT EXISTS WDMContracts (WDMID INTEGER, WDMScriptCode INTEGER, WDMInstrumentName TEXT, WDMSymbol TEXT, WDMLongExpiryDate INTEGER, WDMStrikePrice INTEGER, WDMOptionType TEXT, SCSegment TEXT, " &
-                                                                         "WDMDisplayExpiryDate TEXT, WDMMarketLot INTEGER, WDMTickSize INTEGER, WDMAccruedIntrest TEXT, WDMFaceValue TEXT);" &
-                                                                         "DELETE FROM WDMContracts WHERE WDMScriptCode = 7001;" &
-                                                                         "INSERT INTO WDMContracts VALUES (7001, 7001, 'BOND', 'GOVT30', 1451606400, 0, '', 'Wholesale', '01Jan2030', 1, 1, '5', '1000')")
+                                                                     Masters("DELETE FROM WDMContracts WHERE WDMScriptCode = 7001;" &
+                                                                         "INSERT INTO WDMContracts VALUES (7001, 7001, 'BOND', 'GOVT30', 1451606400, 0, '', 'Wholesale', '01Jan2030', 1, 1, '5', '1000', 'ExternalIRR')")
                                                                      Dim lstrReply As String = modMDI.GetDataFromServer(Constants.OrderConstants.URL_ADD_ORDER,
                                                                          {Constants.OrderBean.f_Exchange, Constants.OrderBean.f_Market, Constants.OrderBean.f_Token, Constants.OrderBean.f_Symbol, Constants.OrderBean.f_BuySellIndicator, Constants.OrderBean.f_Volume, Constants.OrderBean.f_Price, "", ""},
                                                                          {Constants.General.EX_ZALVITRO_VALUE, Constants.General.MKT_DEBT_VALUE, "7001", "GOVT30", Constants.General.BUY, "10", "101", "", ""})
@@ -215,9 +214,17 @@ Public Class orders2Tests
                                                   Assert.Equal("10", lobjWindow.txtQty.Text)
                                                   Assert.Equal(FormatNumber(101, 4), lobjWindow.txtSpread.Text)
                                                   Assert.Equal("DEMO", lobjWindow.backofficeClientCombobox.MyTextData)
+                                                  lobjWindow.txtQty.Text = "20"
+                                                  lobjWindow.BeginInvoke(New System.Action(AddressOf lobjWindow.btnBuySell.PerformClick))
                                                   Return True
                                               End Function)
-        Assert.Empty(lobjUser.Run())
+        lobjUser.WaitForMessage(1)
+        lobjUser.Add("the changed order in the server's book", Function(m)
+                                                                  Dim lobjBook As New RecordSplitter.RecordHelper(modMDI.GetDataFromServer(Constants.OrderConstants.URL_LIST_ORDER, {"", ""}, {"", ""}))
+                                                                  Assert.Equal("20", lobjBook.getFieldByName(Constants.General.ROW_DATA_START, "VOLUME"))
+                                                                  Return True
+                                                              End Function)
+        lobjUser.Run()
     End Sub
 
 End Class

@@ -137,6 +137,12 @@ Partial Public Class frmMDI
             Return Me
         End Get
     End Property
+    ''' <summary>The market watch last made active (its Activated sets it).</summary>
+    Private ReadOnly Property CurrentMarketWatch As frmMultiLegMW_1
+        Get
+            Return gfrmActiveMarketWatch
+        End Get
+    End Property
     Private ReadOnly Property UserPreference As Utilities.UtilitiesHelper.UtilityConnParameters
         Get
             Return gobjUtilityConnParameters
@@ -293,7 +299,6 @@ Partial Public Class frmMDI
     Private ScriptDetails As Object
     Private GetOrderEntryUserControl As Object
     Private MarketData As Object
-    Private CurrentMarketWatch As Object
     Private UCMarketWatch As Object
     Private ToolStripComboBox2 As Object
     Private UIValues As Object

@@ -226,8 +226,17 @@ Partial Public Class frmMDI
     Private Sub cntxMntMonitorActiviyLog_Click(ByVal e As KeyEventArgs)
         OpenActivityLog(e)
     End Sub
+    ''' <summary>
+    ''' Opens the chart window of the scrip key, one window a chart, as the chart holds one scrip
+    ''' and IsFormAlreadyOpen finds a window by its type alone; a child of this window when the
+    ''' program runs in it, as the other chart window (mntZALVITROCharts_Click). The market watch
+    ''' joins token, exchange and market with DATA_DELIMITER, the chart's key with KEY_SEPERATOR_CHR.
+    ''' </summary>
     Private Sub OpenChart(ByVal pstrKey As String)
-        OpenCharts(Nothing)
+        Dim objfrmChart = New frmChart
+        objfrmChart.Key = pstrKey.Replace(Constants.General.DATA_DELIMITER, Constants.General.KEY_SEPERATOR_CHR)
+        If Settings.RunningInMDI = True Then objfrmChart.MdiParent = Me
+        objfrmChart.Show()
     End Sub
     Private Sub OpenMDIKeys(ByVal pobjKey As Object)
         ShortCutCorporateInfo(Nothing)

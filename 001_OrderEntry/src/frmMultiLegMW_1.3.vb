@@ -483,7 +483,7 @@ Partial Public Class frmMultiLegMW_1
 
     Public ReadOnly Property MarketWatchHelper() As MultiLegMW.MarketWatchHelper
         Get
-            Return objMarketWatchHelper
+            Return mMarketWatchHelper
         End Get
     End Property
 

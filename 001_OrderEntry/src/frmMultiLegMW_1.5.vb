@@ -176,6 +176,7 @@ Partial Public Class frmMultiLegMW_1
     End Sub
 
     Private Sub frmMarketWatch_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+        gfrmActiveMarketWatch = Me
 
         ' MktWatchCounter is the upper bound for nooflegs. Clamping here keeps the fill request
         ' below within the legs the window holds.

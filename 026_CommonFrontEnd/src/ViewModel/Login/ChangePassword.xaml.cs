@@ -18,11 +18,10 @@ namespace CommonFrontEnd.ViewModel.Login
 {
     // The request sender, Processor.ClientRequest, under another name.
     using 싎 = CommonFrontEnd.Processor.ClientRequest;
-    internal class ChangePasswordViewModel : INotifyPropertyChanged
+    public class ChangePasswordViewModel : INotifyPropertyChanged
     {
         private int cpuCount;
 
-        private TextBox textBox;
         public static string NewPassword;
         private static string replyTextBox;
         private RelayCommand chgPwdWindowClosing;
@@ -118,9 +117,12 @@ namespace CommonFrontEnd.ViewModel.Login
         private string topPosition = b.wn.싰싿();
         private string width = b.wn.싿슧();
         private string height = b.wn.싿싐();
-        private System.Windows.Controls.PasswordBox oldPasswordBox = new System.Windows.Controls.PasswordBox();
-        private System.Windows.Controls.PasswordBox newPasswordBox = new System.Windows.Controls.PasswordBox();
-        private System.Windows.Controls.PasswordBox confirmPasswordBox = new System.Windows.Controls.PasswordBox();
+        // The click's own password boxes, made on first use and kept as objects, so that the view
+        // model (its checks and the gateway's reply) loads where WPF does not (README, Mended for Mono).
+        private object oldBox, newBox, confirmBox;
+        private System.Windows.Controls.PasswordBox oldPasswordBox { get { return (System.Windows.Controls.PasswordBox)(oldBox ?? (oldBox = new System.Windows.Controls.PasswordBox())); } set { oldBox = value; } }
+        private System.Windows.Controls.PasswordBox newPasswordBox { get { return (System.Windows.Controls.PasswordBox)(newBox ?? (newBox = new System.Windows.Controls.PasswordBox())); } set { newBox = value; } }
+        private System.Windows.Controls.PasswordBox confirmPasswordBox { get { return (System.Windows.Controls.PasswordBox)(confirmBox ?? (confirmBox = new System.Windows.Controls.PasswordBox())); } set { confirmBox = value; } }
         /// <summary>
         /// Images and visible-text boxes start in their hidden state, then a saved window position
         /// replaces the defaults if the configuration holds one for this dialog.

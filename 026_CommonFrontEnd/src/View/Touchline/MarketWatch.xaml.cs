@@ -55,6 +55,24 @@ namespace CommonFrontEnd.View.Touchline
 
         public void AddRowToMW(string pstrMessage, int legcount) => objMKtWatchVM.AddNewScrip(pstrMessage, legcount);
 
+        /// <summary>
+        /// A watch chosen in the watch box opens it in a tab of its own (the user-defined watch's
+        /// command, which takes the grid and the tab control), unless the view model is resetting
+        /// the box while another kind of watch opens (or choosing the watch it starts with).
+        /// </summary>
+        private void cb_watchlist_SelectionChanged(object sender, SelectionChangedEventArgs e)
+        {
+            if (objMKtWatchVM != null && objMKtWatchVM.UserDefined_Flag)
+                objMKtWatchVM.SelectionChanged_UserDefined.Execute(System.Tuple.Create<object, object>(MWdatagrid, tabWatches));
+        }
+
+        /// <summary>The tab chosen fills the grid with its watch's scrips.</summary>
+        private void tabWatches_SelectionChanged(object sender, SelectionChangedEventArgs e)
+        {
+            if (e.OriginalSource == tabWatches)
+                objMKtWatchVM.TabSelectionChanged_Event.Execute(System.Tuple.Create<object, object>(MWdatagrid, tabWatches));
+        }
+
         private void DataGrid_ScrollChanged(object sender, ScrollChangedEventArgs e) => objMKtWatchVM.DataGrid_ScrollChanged(sender, e);
         private void DataGrid_PreviewKeyDown(object sender, System.Windows.Input.KeyEventArgs e) => objMKtWatchVM.DataGrid_PreviewPageUpDown(sender, e);
         private void DataGrid_Sorting(object sender, DataGridSortingEventArgs e) => objMKtWatchVM.DataGrid_Sorting(sender, e);

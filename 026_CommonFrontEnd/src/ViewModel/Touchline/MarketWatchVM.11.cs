@@ -300,6 +300,8 @@ namespace CommonFrontEnd.ViewModel.Touchline
                     #region COMBOS SELECTER
 
                     FileType = MarketWatchModel.FileType.UserDefine.ToString();
+                    // The tab's watch, whose file the tab's selection reads.
+                    TabName = ScripProfComboSelectedItem;
 
                     // The other combos are reset only while the user-defined flag is up, and their
                     // flags are lowered for the same reason as in the markets path.
@@ -328,7 +330,8 @@ namespace CommonFrontEnd.ViewModel.Touchline
                     newTab.FontFamily = new FontFamily("Segoe UI");
                     newTab.FontWeight = FontWeights.Bold;
                     tabControl.Items.Add(newTab);
-                    newTab.Name = "New_WatchTab";
+                    // A user-defined watch's tab, whose selection reads the watch's file.
+                    newTab.Name = MarketWatchModel.DefaultProfileName.UserDefine.ToString();
                     newTab.IsSelected = true;
                     TitleTouchLine = "TouchLine: " + CurrentTabSlected + "- (" + ObjTouchlineDataCollection.Count + ")";
                 }

@@ -147,13 +147,18 @@ namespace CommonFrontEnd.ViewModel.Touchline
                 }
                 if (records != null)
                 {
-                    // This is the same first-row offset as above, so records[count] and broadcast
-                    // row deferred + count describe the same instrument.
-                    int deferred = Convert.ToInt32(mwBroadcastRecordHelper.getField(Values.Number_Two, Values.Number_Two)) + 4;
-                    // This is the start of the second block of rows, one past the first block's
-                    // end. With n = 10 and a count of 5 it is 5 + 14 + 1 = 20, so the second-block
-                    // row for count is 20 + count.
-                    int recordslen1 = Convert.ToInt32(mwBroadcastRecordHelper.getField(Convert.ToInt32(mwBroadcastRecordHelper.getField(Values.Number_Two, Values.Number_Two)) + 3, Values.Number_Two)) + deferred + 1;
+                    // Both stay 0 for the lines of a watch file, which has no reply rows.
+                    int deferred = 0, recordslen1 = 0;
+                    if (mwBroadcastRecordHelper != null)
+                    {
+                        // This is the same first-row offset as above, so records[count] and broadcast
+                        // row deferred + count describe the same instrument.
+                        deferred = Convert.ToInt32(mwBroadcastRecordHelper.getField(Values.Number_Two, Values.Number_Two)) + 4;
+                        // This is the start of the second block of rows, one past the first block's
+                        // end. With n = 10 and a count of 5 it is 5 + 14 + 1 = 20, so the second-block
+                        // row for count is 20 + count.
+                        recordslen1 = Convert.ToInt32(mwBroadcastRecordHelper.getField(Convert.ToInt32(mwBroadcastRecordHelper.getField(Values.Number_Two, Values.Number_Two)) + 3, Values.Number_Two)) + deferred + 1;
+                    }
                     int count = 0;
                     int count1 = 0;
                     // count advances on every record, kept or skipped, so the broadcast row
@@ -197,65 +202,69 @@ namespace CommonFrontEnd.ViewModel.Touchline
                                 continue;
                             }
                         }
-                        // Each field is copied only when the broadcast row is long enough to hold
-                        // it. Shorter rows leave that property at its default.
-                        if (mwBroadcastRecordHelper.records[deferred + count].Length > 48) objTouchLine.Exchange0 = mwBroadcastRecordHelper.records[deferred + count][48];
-                        if (mwBroadcastRecordHelper.records[deferred + count].Length > 49) objTouchLine.Market0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Fourtynine];
-                        if (mwBroadcastRecordHelper.records[deferred + count].Length > 4) objTouchLine.Token0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Four];
-                        if (mwBroadcastRecordHelper.records[deferred + count].Length > 14) objTouchLine.AvgTrdPr0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Fourteen];
-                        if (mwBroadcastRecordHelper.records[deferred + count].Length > 5) objTouchLine.Ntoken0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Five];
-                        if (mwBroadcastRecordHelper.records[deferred + count].Length > 6) objTouchLine.Btoken0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Six];
-                        if (mwBroadcastRecordHelper.records[deferred + count].Length > 44) objTouchLine.ZALVITROGrpL0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Fourtyfour];
-                        if (mwBroadcastRecordHelper.records[deferred + count].Length > 43) objTouchLine.IsIn0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Fourtythree];
-                        if (mwBroadcastRecordHelper.records[deferred + count].Length > 38) objTouchLine.Ser0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Thirtyeight];
-                        if (mwBroadcastRecordHelper.records[deferred + count].Length > 59) objTouchLine.Coupon0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Fiftynine];
-                        if (mwBroadcastRecordHelper.records[deferred + count].Length > 47) objTouchLine.DTExpL0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Fourtyseven];
-                        if (mwBroadcastRecordHelper.records[deferred + count].Length > 53) objTouchLine.ExpiryDateL0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Fiftythree];
-                        if (mwBroadcastRecordHelper.records[deferred + count].Length > 40) objTouchLine.ExpDateInt0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Fourty];
-                        // This branch needs column 2 to equal the futures value and column 3 to
-                        // equal the index-option value. All other rows take the borrow and lend
-                        // fields instead.
-                        if (mwBroadcastRecordHelper.records[deferred + count].Length > 2 && mwBroadcastRecordHelper.records[deferred + count][2] == Values.ContractFutures && mwBroadcastRecordHelper.records[deferred + count].Length > 3 && mwBroadcastRecordHelper.records[deferred + count][Values.Number_Three] == Values.ContractOptIndex)
+                        // Only a server reply has these rows; a watch file's line has none.
+                        if (mwBroadcastRecordHelper != null)
                         {
-                            if (mwBroadcastRecordHelper.records[deferred + count].Length > 64) objTouchLine.LowerLPPRange0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Seventytwo];
-                            if (mwBroadcastRecordHelper.records[deferred + count].Length > 63) objTouchLine.UpperLPPRange0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Seventythree];
-                            if (mwBroadcastRecordHelper.records[deferred + count].Length > 62) objTouchLine.VolAsk0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Seventyfour];
+                            // Each field is copied only when the broadcast row is long enough to hold
+                            // it. Shorter rows leave that property at its default.
+                            if (mwBroadcastRecordHelper.records[deferred + count].Length > 48) objTouchLine.Exchange0 = mwBroadcastRecordHelper.records[deferred + count][48];
+                            if (mwBroadcastRecordHelper.records[deferred + count].Length > 49) objTouchLine.Market0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Fourtynine];
+                            if (mwBroadcastRecordHelper.records[deferred + count].Length > 4) objTouchLine.Token0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Four];
+                            if (mwBroadcastRecordHelper.records[deferred + count].Length > 14) objTouchLine.AvgTrdPr0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Fourteen];
+                            if (mwBroadcastRecordHelper.records[deferred + count].Length > 5) objTouchLine.Ntoken0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Five];
+                            if (mwBroadcastRecordHelper.records[deferred + count].Length > 6) objTouchLine.Btoken0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Six];
+                            if (mwBroadcastRecordHelper.records[deferred + count].Length > 44) objTouchLine.ZALVITROGrpL0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Fourtyfour];
+                            if (mwBroadcastRecordHelper.records[deferred + count].Length > 43) objTouchLine.IsIn0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Fourtythree];
+                            if (mwBroadcastRecordHelper.records[deferred + count].Length > 38) objTouchLine.Ser0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Thirtyeight];
+                            if (mwBroadcastRecordHelper.records[deferred + count].Length > 59) objTouchLine.Coupon0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Fiftynine];
+                            if (mwBroadcastRecordHelper.records[deferred + count].Length > 47) objTouchLine.DTExpL0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Fourtyseven];
+                            if (mwBroadcastRecordHelper.records[deferred + count].Length > 53) objTouchLine.ExpiryDateL0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Fiftythree];
+                            if (mwBroadcastRecordHelper.records[deferred + count].Length > 40) objTouchLine.ExpDateInt0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Fourty];
+                            // This branch needs column 2 to equal the futures value and column 3 to
+                            // equal the index-option value. All other rows take the borrow and lend
+                            // fields instead.
+                            if (mwBroadcastRecordHelper.records[deferred + count].Length > 2 && mwBroadcastRecordHelper.records[deferred + count][2] == Values.ContractFutures && mwBroadcastRecordHelper.records[deferred + count].Length > 3 && mwBroadcastRecordHelper.records[deferred + count][Values.Number_Three] == Values.ContractOptIndex)
+                            {
+                                if (mwBroadcastRecordHelper.records[deferred + count].Length > 64) objTouchLine.LowerLPPRange0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Seventytwo];
+                                if (mwBroadcastRecordHelper.records[deferred + count].Length > 63) objTouchLine.UpperLPPRange0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Seventythree];
+                                if (mwBroadcastRecordHelper.records[deferred + count].Length > 62) objTouchLine.VolAsk0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Seventyfour];
+                            }
+                            else
+                            {
+                                if (mwBroadcastRecordHelper.records[deferred + count].Length > 72) objTouchLine.BorrowAmntInLacs0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Seventytwo];
+                                if (mwBroadcastRecordHelper.records[deferred + count].Length > 73) objTouchLine.BorrowRate0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Seventythree];
+                                if (mwBroadcastRecordHelper.records[deferred + count].Length > 74) objTouchLine.LendAmntInLacs0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Seventyfour];
+                                if (mwBroadcastRecordHelper.records[deferred + count].Length > 75) objTouchLine.LendRate0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Seventyfive];
+                            }
+                            if (mwBroadcastRecordHelper.records[deferred + count].Length > 35) objTouchLine.ULTPL0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Thirtyfive];
+                            if (mwBroadcastRecordHelper.records[deferred + count].Length > 33)
+                            {
+                                // Spread is column 19 minus column 16. It is set only when both values
+                                // are present, are not the M marker and are not zero. For example,
+                                // 101.50 and 100.00 give 1.5, written with the M format string.
+                                if (mwBroadcastRecordHelper.records[deferred + count].Length > 16 && mwBroadcastRecordHelper.records[deferred + count][Values.Number_Sixteen] != Values.FileType_M && (object)mwBroadcastRecordHelper.records[deferred + count][Values.Number_Sixteen] != null && mwBroadcastRecordHelper.records[deferred + count][Values.Number_Sixteen] != Constants.ValueAsZero
+                                    && mwBroadcastRecordHelper.records[deferred + count].Length > 19 && mwBroadcastRecordHelper.records[deferred + count][19] != Values.FileType_M && (object)mwBroadcastRecordHelper.records[deferred + count][19] != null && mwBroadcastRecordHelper.records[deferred + count][19] != Constants.ValueAsZero)
+                                    objTouchLine.Spread0 = (Convert.ToDouble(mwBroadcastRecordHelper.records[deferred + count][19]) - Convert.ToDouble(mwBroadcastRecordHelper.records[deferred + count][Values.Number_Sixteen])).ToString(Values.FileType_M);
+                            }
+                            if (mwBroadcastRecordHelper.records[deferred + count].Length > 39) objTouchLine.InsTypL0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Thirtynine];
+                            if (mwBroadcastRecordHelper.records[deferred + count].Length > 50) objTouchLine.MulPlrL0 = mwBroadcastRecordHelper.records[deferred + count][50];
+                            if (mwBroadcastRecordHelper.records[deferred + count].Length > 60) objTouchLine.NoOfDays0 = mwBroadcastRecordHelper.records[deferred + count][60];
+                            if (mwBroadcastRecordHelper.records[deferred + count].Length > 46) objTouchLine.MktLotL0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Fourtysix];
+                            if (mwBroadcastRecordHelper.records[deferred + count].Length > 42) objTouchLine.OTypeL0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Fourtytwo];
+                            if (mwBroadcastRecordHelper.records[deferred + count].Length > 52) objTouchLine.TUnitL0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Fiftytwo];
+                            if (mwBroadcastRecordHelper.records[deferred + count].Length > 44) objTouchLine.UseGroup0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Fourtyfour];
+                            if (mwBroadcastRecordHelper.records[deferred + count].Length > 45) objTouchLine.UseSymbol0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Fourtyfive];
+                            if (mwBroadcastRecordHelper.records[deferred + count].Length > 25) objTouchLine.LifetimeLow0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Twentyfive];
+                            if (mwBroadcastRecordHelper.records[deferred + count].Length > 26) objTouchLine.LifetimeHigh0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Twentysix];
+                            if (mwBroadcastRecordHelper.records[deferred + count].Length > 33) objTouchLine.SLBYIELD0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Thirtythree];
+                            if (mwBroadcastRecordHelper.records[deferred + count].Length > 86) objTouchLine.UAssetL0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Eightysix];
+                            if (mwBroadcastRecordHelper.records[deferred + count].Length > 66) objTouchLine.SettlementType0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Sixtysix];
+                            if (mwBroadcastRecordHelper.records[deferred + count].Length > 68) objTouchLine.RepoTenor0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Sixtyeight];
+                            if (mwBroadcastRecordHelper.records[deferred + count].Length > 69) objTouchLine.SecurityType0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Sixtynine];
+                            if (mwBroadcastRecordHelper.records[deferred + count].Length > 69) objTouchLine.RepoType0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Sixtynine];
+                            if (mwBroadcastRecordHelper.records[deferred + count].Length > 30) objTouchLine.LowerCtLmt0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Thirty];
+                            if (mwBroadcastRecordHelper.records[deferred + count].Length > 29) objTouchLine.UpperCtLmt0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Twentynine];
                         }
-                        else
-                        {
-                            if (mwBroadcastRecordHelper.records[deferred + count].Length > 72) objTouchLine.BorrowAmntInLacs0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Seventytwo];
-                            if (mwBroadcastRecordHelper.records[deferred + count].Length > 73) objTouchLine.BorrowRate0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Seventythree];
-                            if (mwBroadcastRecordHelper.records[deferred + count].Length > 74) objTouchLine.LendAmntInLacs0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Seventyfour];
-                            if (mwBroadcastRecordHelper.records[deferred + count].Length > 75) objTouchLine.LendRate0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Seventyfive];
-                        }
-                        if (mwBroadcastRecordHelper.records[deferred + count].Length > 35) objTouchLine.ULTPL0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Thirtyfive];
-                        if (mwBroadcastRecordHelper.records[deferred + count].Length > 33)
-                        {
-                            // Spread is column 19 minus column 16. It is set only when both values
-                            // are present, are not the M marker and are not zero. For example,
-                            // 101.50 and 100.00 give 1.5, written with the M format string.
-                            if (mwBroadcastRecordHelper.records[deferred + count].Length > 16 && mwBroadcastRecordHelper.records[deferred + count][Values.Number_Sixteen] != Values.FileType_M && (object)mwBroadcastRecordHelper.records[deferred + count][Values.Number_Sixteen] != null && mwBroadcastRecordHelper.records[deferred + count][Values.Number_Sixteen] != Constants.ValueAsZero
-                                && mwBroadcastRecordHelper.records[deferred + count].Length > 19 && mwBroadcastRecordHelper.records[deferred + count][19] != Values.FileType_M && (object)mwBroadcastRecordHelper.records[deferred + count][19] != null && mwBroadcastRecordHelper.records[deferred + count][19] != Constants.ValueAsZero)
-                                objTouchLine.Spread0 = (Convert.ToDouble(mwBroadcastRecordHelper.records[deferred + count][19]) - Convert.ToDouble(mwBroadcastRecordHelper.records[deferred + count][Values.Number_Sixteen])).ToString(Values.FileType_M);
-                        }
-                        if (mwBroadcastRecordHelper.records[deferred + count].Length > 39) objTouchLine.InsTypL0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Thirtynine];
-                        if (mwBroadcastRecordHelper.records[deferred + count].Length > 50) objTouchLine.MulPlrL0 = mwBroadcastRecordHelper.records[deferred + count][50];
-                        if (mwBroadcastRecordHelper.records[deferred + count].Length > 60) objTouchLine.NoOfDays0 = mwBroadcastRecordHelper.records[deferred + count][60];
-                        if (mwBroadcastRecordHelper.records[deferred + count].Length > 46) objTouchLine.MktLotL0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Fourtysix];
-                        if (mwBroadcastRecordHelper.records[deferred + count].Length > 42) objTouchLine.OTypeL0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Fourtytwo];
-                        if (mwBroadcastRecordHelper.records[deferred + count].Length > 52) objTouchLine.TUnitL0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Fiftytwo];
-                        if (mwBroadcastRecordHelper.records[deferred + count].Length > 44) objTouchLine.UseGroup0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Fourtyfour];
-                        if (mwBroadcastRecordHelper.records[deferred + count].Length > 45) objTouchLine.UseSymbol0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Fourtyfive];
-                        if (mwBroadcastRecordHelper.records[deferred + count].Length > 25) objTouchLine.LifetimeLow0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Twentyfive];
-                        if (mwBroadcastRecordHelper.records[deferred + count].Length > 26) objTouchLine.LifetimeHigh0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Twentysix];
-                        if (mwBroadcastRecordHelper.records[deferred + count].Length > 33) objTouchLine.SLBYIELD0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Thirtythree];
-                        if (mwBroadcastRecordHelper.records[deferred + count].Length > 86) objTouchLine.UAssetL0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Eightysix];
-                        if (mwBroadcastRecordHelper.records[deferred + count].Length > 66) objTouchLine.SettlementType0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Sixtysix];
-                        if (mwBroadcastRecordHelper.records[deferred + count].Length > 68) objTouchLine.RepoTenor0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Sixtyeight];
-                        if (mwBroadcastRecordHelper.records[deferred + count].Length > 69) objTouchLine.SecurityType0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Sixtynine];
-                        if (mwBroadcastRecordHelper.records[deferred + count].Length > 69) objTouchLine.RepoType0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Sixtynine];
-                        if (mwBroadcastRecordHelper.records[deferred + count].Length > 30) objTouchLine.LowerCtLmt0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Thirty];
-                        if (mwBroadcastRecordHelper.records[deferred + count].Length > 29) objTouchLine.UpperCtLmt0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Twentynine];
 
                         // Added a new column Index = count which contains the sequence of adding records.
                         objTouchLine.Index = count1;
@@ -326,22 +335,26 @@ namespace CommonFrontEnd.ViewModel.Touchline
                             }
                             objTouchLine.ExpiryDateL0 = CommonFunctions.GetExpiryDate(objTouchLine.Scriptcode0, Common.Enumerations.Order.Exchanges.ZALVITRO.ToString(), segmentId);
                         }
-                        // When the row has column 41, the broadcast value replaces the strike
-                        // worked out above for every segment.
-                        if (mwBroadcastRecordHelper.records[deferred + count].Length > 41) objTouchLine.StrikePriceL0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Fourtyone];
-                        // These two columns are read without a length check, so a row shorter than
-                        // 14 columns throws and ends the load.
-                        objTouchLine.LastTradeTime0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Thirteen];
-                        objTouchLine.TTQL0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Seven];
-                        // The MWRF fields come from the second block. They use the same count
-                        // offset, so the second-block row for each instrument sits at recordslen1
-                        // + count.
-                        objTouchLine.MWRFID0 = mwBroadcastRecordHelper.records[recordslen1 + count][Values.Number_Zero];
-                        objTouchLine.MWRFExchange0 = mwBroadcastRecordHelper.records[recordslen1 + count][Values.Number_One];
-                        objTouchLine.MWRFMarket0 = mwBroadcastRecordHelper.records[recordslen1 + count][Values.Number_Two];
-                        objTouchLine.MWRFToken0 = mwBroadcastRecordHelper.records[recordslen1 + count][Values.Number_Three];
-                        objTouchLine.MWRFRowState0 = mwBroadcastRecordHelper.records[recordslen1 + count][Values.Number_Four];
-                        objTouchLine.MWRFYPos0 = mwBroadcastRecordHelper.records[recordslen1 + count][Values.Number_Five];
+                        // A watch file's line carries no reply rows, so its row keeps the scrip alone.
+                        if (mwBroadcastRecordHelper != null)
+                        {
+                            // When the row has column 41, the broadcast value replaces the strike
+                            // worked out above for every segment.
+                            if (mwBroadcastRecordHelper.records[deferred + count].Length > 41) objTouchLine.StrikePriceL0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Fourtyone];
+                            // These two columns are read without a length check, so a row shorter than
+                            // 14 columns throws and ends the load.
+                            objTouchLine.LastTradeTime0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Thirteen];
+                            objTouchLine.TTQL0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Seven];
+                            // The MWRF fields come from the second block. They use the same count
+                            // offset, so the second-block row for each instrument sits at recordslen1
+                            // + count.
+                            objTouchLine.MWRFID0 = mwBroadcastRecordHelper.records[recordslen1 + count][Values.Number_Zero];
+                            objTouchLine.MWRFExchange0 = mwBroadcastRecordHelper.records[recordslen1 + count][Values.Number_One];
+                            objTouchLine.MWRFMarket0 = mwBroadcastRecordHelper.records[recordslen1 + count][Values.Number_Two];
+                            objTouchLine.MWRFToken0 = mwBroadcastRecordHelper.records[recordslen1 + count][Values.Number_Three];
+                            objTouchLine.MWRFRowState0 = mwBroadcastRecordHelper.records[recordslen1 + count][Values.Number_Four];
+                            objTouchLine.MWRFYPos0 = mwBroadcastRecordHelper.records[recordslen1 + count][Values.Number_Five];
+                        }
                         // A row is added only after all of its fields are set.
                         ObjTouchlineDataCollection.Add(objTouchLine);
                         count++;

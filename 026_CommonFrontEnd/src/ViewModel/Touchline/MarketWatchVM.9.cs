@@ -337,7 +337,12 @@ namespace CommonFrontEnd.ViewModel.Touchline
                         if (((FrameworkElement)Tab.SelectedItem).Name == MarketWatchModel.DefaultProfileName.UserDefine.ToString())
                         {
                             #region MarketWatch1
-                            CookTouchLineData(TabName);
+                            // No server reply: the rows come from the file of the tab's watch,
+                            // the one CookTouchLineData reads by TabType.
+                            string tabType = TabType;
+                            TabType = TabName;
+                            CookTouchLineData(null);
+                            TabType = tabType;
                             FileType = MarketWatchModel.FileType.UserDefine.ToString();
                             #endregion
                         }

@@ -16,6 +16,7 @@ namespace CommonFrontEnd
             base.OnStartup(e);
             AddResources();
             MemoryManager.OnLogonReplyReceived = MainWindowVM.MemoryManager_OnLogonReplyReceived;
+            ReadyExchanges();
             // The terminal's type as the login's start (MainWindowVM.LoginInitiation) sets it where
             // the back office is not allowed: the exchange's own terminal, whose login sends the
             // registration and logon requests.
@@ -24,6 +25,25 @@ namespace CommonFrontEnd
             MainWindow = new MainWindow();
             MainWindow.Show();
             MainWindowVM.GetInstance.LoginScreenClick(null);
+        }
+
+        /// <summary>
+        /// The exchanges, markets and segments that the screens' exchange and market boxes list
+        /// (020's UtilityEMS, which 001's login fills from its server's reply): this terminal's
+        /// exchange (1) with its equity (1), derivative (2), commodity (3) and currency (4) markets
+        /// and their segments, at the places of UtilityEMS's names.
+        /// </summary>
+        private static void ReadyExchanges()
+        {
+            int[] exchanges = new int[8];
+            int[,] markets = new int[8, 10];
+            int[,,] segments = new int[8, 10, 7];
+            exchanges[1] = 1;
+            markets[1, 1] = 1; segments[1, 1, 1] = 1;
+            markets[1, 2] = 2; segments[1, 2, 2] = 2; segments[1, 2, 3] = 3;
+            markets[1, 3] = 3; segments[1, 3, 4] = 4; segments[1, 3, 5] = 5; segments[1, 3, 6] = 6;
+            markets[1, 4] = 4; segments[1, 4, 2] = 2; segments[1, 4, 3] = 3;
+            Utilities.UtilitiesHelper.UtilityEMS.GetInstance.InitializeEMS(exchanges, markets, segments, 9, 6, null);
         }
 
         /// <summary>

@@ -332,7 +332,9 @@ namespace CommonFrontEnd.ViewModel
     }
 
     /// <summary>
-    /// Constants of BasketVM.
+    /// Constants of BasketVM. The basket filters (BktNameFilter, BktId, each closed by DESCEND)
+    /// select the basket list's rows by the reply's columns; SysString names the type of the
+    /// request's field arrays.
     /// </summary>
     public static class LangTags
     {
@@ -355,8 +357,8 @@ namespace CommonFrontEnd.ViewModel
         public const string SLST = "SLST";
         public const string MachineId = "MachineId";
         public const string REMOVEBSKT = "REMOVEBSKT";
-        public const string BktId = "BktId";
-        public const string DESCEND = "DESCEND";
+        public const string BktId = "BasketId = '";
+        public const string DESCEND = "'";
         public const string Cash = "Cash";
         public const string FuturePlus = "FuturePlus";
         public const string _VMGrpSelectionChngd = "VMGrpSelectionChngd";
@@ -368,12 +370,12 @@ namespace CommonFrontEnd.ViewModel
         public const string GrpFilter = "GrpFilter";
         public const string SYMBOL = "SYMBOL";
         public const string MemberId = "MemberId";
-        public const string BktNameFilter = "BktNameFilter";
+        public const string BktNameFilter = "BktName = '";
         public const string TraderId = "TraderId";
         public const string BktName = "BktName";
         public const string ProductId = "ProductId";
         public const string Flags = "Flags";
-        public const string SysString = "SysString";
+        public const string SysString = "System.String";
         public const string CURLServlet = "CURLServlet";
         public const string ZALVITROScripTag = "ZALVITROScripTag";
         public const string KeySeparator = "KeySeparator";

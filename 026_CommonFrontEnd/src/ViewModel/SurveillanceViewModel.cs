@@ -50,7 +50,7 @@ namespace CommonFrontEnd.ViewModel
                 if (value != null)
                 {
                     surveillanceMsg = value;
-                    NotifyStaticPropertyChanged("surveillanceMsg");
+                    NotifyStaticPropertyChanged(nameof(SurveillanceMsg));
                 }
                 else if (value == null)
                     surveillanceMsg = value;

@@ -743,9 +743,10 @@ namespace CommonFrontEnd.ViewModel
 
         #region Methods
 
+        /// <summary>The dealer and trader screen: the window that DealerTrader opens, with its checks.</summary>
         private void DealerTraderScreen()
         {
-
+            DealerTrader(_hotKey);
         }
         #endregion
 

@@ -24,7 +24,6 @@ namespace CommonFrontEnd.Tests
     /// </summary>
     public class GatewayFixture : IDisposable
     {
-        const int Port = 19361;
         readonly string folder = Path.Combine(Path.GetTempPath(), "GatewayTests" + Guid.NewGuid().ToString("N"));
         readonly string startDirectory = Environment.CurrentDirectory;
         readonly TcpListener gateway;
@@ -36,9 +35,11 @@ namespace CommonFrontEnd.Tests
             string work = Path.Combine(folder, "bin", "work");
             Directory.CreateDirectory(work);
             File.Copy(messages, Path.Combine(work, "Messages.xml"));
-            File.WriteAllLines(Path.Combine(folder, "Bolt.ini"), new[] { "[TCPCommunication]", "CommunicationIP=127.0.0.1", "CommunicationPort=" + Port });
+            // A free port chosen now, as other runs of these tests may listen at the same time.
+            gateway = OrderGateway.Program.Start(0, messages);
+            int port = ((System.Net.IPEndPoint)gateway.LocalEndpoint).Port;
+            File.WriteAllLines(Path.Combine(folder, "Bolt.ini"), new[] { "[TCPCommunication]", "CommunicationIP=127.0.0.1", "CommunicationPort=" + port });
             Environment.CurrentDirectory = work;
-            gateway = OrderGateway.Program.Start(Port, messages);
             ManualResetEvent started = new ManualResetEvent(false);
             new Thread(() =>
             {

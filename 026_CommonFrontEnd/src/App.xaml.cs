@@ -21,6 +21,10 @@ namespace CommonFrontEnd
             // registration and logon requests.
             if (!MarketWatch.Shared.SessionData.GETInstance.IsBowAllowed)
                 MarketWatch.Shared.SessionData.GETInstance.IsZalvitroTerminal = true;
+            // The masters, once as the terminal opens (the terminal's type chooses them): the
+            // scrips that the orders, trades and positions look up, the clients, the indices.
+            MasterSharedMemory.ReadAllMasters();
+            MasterSharedMemory.Instantiation();
             MainWindow = new MainWindow();
             MainWindow.Show();
             MainWindowVM.GetInstance.LoginScreenClick(null);

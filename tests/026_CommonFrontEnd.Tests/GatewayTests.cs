@@ -2,6 +2,7 @@ using System;
 using System.IO;
 using System.Linq;
 using System.Net.Sockets;
+using System.Text.RegularExpressions;
 using System.Threading;
 using System.Windows.Threading;
 using CommonFrontEnd.Controller;
@@ -16,34 +17,40 @@ using Xunit;
 namespace CommonFrontEnd.Tests
 {
     /// <summary>
-    /// The front end's side of the order gateway as the login screen starts it: the memories, the
-    /// socket of MemoryManager.AsynchronousClient (Bolt.ini two folders up names the stand-in
-    /// gateway of stubs/OrderGateway on 127.0.0.1) and the ReceiverController, on a thread running
-    /// a dispatcher as the screens' thread does. Requests go out through SenderController; the
-    /// replies come back through ReplyQueue and MemoryManager.DecodeResponse.
+    /// The front end's side of the order gateway as App's start and the login screen ready it, in
+    /// the program's layout that the build gives the test's output folder: the shipped settings and
+    /// masters with the stand-in masters of stubs/OrderGateway put in place as the README's start
+    /// does, and the shipped Bolt.ini two folders up, pointed at the stand-in gateway's free port.
+    /// App's start reads the masters; the login starts the memories, the socket of
+    /// MemoryManager.AsynchronousClient and the ReceiverController, on a thread running a dispatcher
+    /// as the screens' thread does. Requests go out through SenderController; the replies come back
+    /// through ReplyQueue and MemoryManager.DecodeResponse.
     /// </summary>
     public class GatewayFixture : IDisposable
     {
-        readonly string folder = Path.Combine(Path.GetTempPath(), "GatewayTests" + Guid.NewGuid().ToString("N"));
         readonly string startDirectory = Environment.CurrentDirectory;
+        readonly string boltIni, shippedBoltIni;
         readonly TcpListener gateway;
         public Dispatcher Screens;
 
         public GatewayFixture()
         {
-            string messages = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Messages.xml");
-            string work = Path.Combine(folder, "bin", "work");
-            Directory.CreateDirectory(work);
-            File.Copy(messages, Path.Combine(work, "Messages.xml"));
+            string here = AppDomain.CurrentDomain.BaseDirectory;
+            Environment.CurrentDirectory = here;
+            File.Copy(Path.Combine(here, "Masters", "Settings.sqlite"), Path.Combine(here, "Settings.sqlite"), true);
             // A free port chosen now, as other runs of these tests may listen at the same time.
-            gateway = OrderGateway.Program.Start(0, messages);
+            gateway = OrderGateway.Program.Start(0, Path.Combine(here, "Messages.xml"));
             int port = ((System.Net.IPEndPoint)gateway.LocalEndpoint).Port;
-            File.WriteAllLines(Path.Combine(folder, "Bolt.ini"), new[] { "[TCPCommunication]", "CommunicationIP=127.0.0.1", "CommunicationPort=" + port });
-            Environment.CurrentDirectory = work;
+            boltIni = Path.GetFullPath(Path.Combine(here, "..", "..", "Bolt.ini"));
+            shippedBoltIni = File.ReadAllText(boltIni);
+            File.WriteAllText(boltIni, Regex.Replace(shippedBoltIni, @"CommunicationPort=\d+", "CommunicationPort=" + port));
             ManualResetEvent started = new ManualResetEvent(false);
             new Thread(() =>
             {
                 Screens = Dispatcher.CurrentDispatcher;
+                // App.OnStartup: the exchange's own terminal, and its masters.
+                MarketWatch.Shared.SessionData.GETInstance.IsZalvitroTerminal = true;
+                MasterSharedMemory.ReadAllMasters();
                 MemoryManager.InitializeDefaultMemory();
                 // The trader's role, as the login screen sets it before the logon (AssignRole).
                 MarketWatch.Shared.SessionData.GETInstance.Role = Common.Enumerations.Role.Trader.ToString();
@@ -58,8 +65,8 @@ namespace CommonFrontEnd.Tests
         public void Dispose()
         {
             gateway.Stop();
+            File.WriteAllText(boltIni, shippedBoltIni);
             Environment.CurrentDirectory = startDirectory;
-            Directory.Delete(folder, true);
         }
 
         /// <summary>

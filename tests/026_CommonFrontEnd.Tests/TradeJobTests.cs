@@ -1,4 +1,5 @@
 using System;
+using System.Collections.Generic;
 using System.Linq;
 using System.Threading;
 using System.Windows.Threading;
@@ -34,7 +35,6 @@ namespace CommonFrontEnd.Tests
         /// </summary>
         void Cross(long scrip)
         {
-            MasterSharedMemory.objScripMasterDictAll[scrip] = new ScripMasterAll { ScripCode = scrip, ScripId = "S" + scrip, QuantityMultiplier = 1, Precision = 2 };
             OnScreens(() =>
             {
                 foreach (string side in new[] { "B", "S" })
@@ -100,8 +100,8 @@ namespace CommonFrontEnd.Tests
             Assert.Equal(10, ((NetPosition)MemoryManager.NetPositionSWDemoDict[Scrip + "_CLA"]).BuyQty);
             Assert.Equal(10, ((NetPosition)MemoryManager.NetPositionSWDemoDict[Scrip + "_CLB"]).SellQty);
 
-            // The net position windows' rows: one a client, one a scrip.
-            Assert.Equal(new[] { "CLA", "CLB" }, NetPositionMemory.NetPositionCWDataCollection.Select(row => row.ClientId).OrderBy(id => id));
+            // The net position windows' rows: one a client (the other tests' clients have theirs), one a scrip.
+            Assert.Subset(new HashSet<string>(NetPositionMemory.NetPositionCWDataCollection.Select(row => row.ClientId)), new HashSet<string> { "CLA", "CLB" });
             ScripWisePositionModel scrip = Assert.Single(NetPositionMemory.NetPositionSWDataCollection, row => row.ScripCode == Scrip);
             Assert.Equal(10, scrip.BuyQty);
             Assert.Equal(10, scrip.SellQty);

@@ -276,56 +276,14 @@ namespace CommonFrontEnd.SharedMemories
                 objASMGSMMasterDict = new Dictionary<long, ASMGSM>();
                 // Client masters and entitlements load before the NSE check, so they are available
                 // even if the terminal falls back to ZALVITRO only.
-                ReadClientMasters();
+                // The loaders that show WPF message boxes run through ScreenUpdate, which skips
+                // them where WPF can't load (Mono).
+                CommonFunctions.ScreenUpdate(ReadClientMasters);
                 ReadClientEntitlements();
-                if (UtilityLoginDetails.GETInstance.IsBowAllowed && UtilityLoginDetails.GETInstance.IsBowTerminal)
-                {
-                    var result = MessageBoxResult.No;
-                    // NSE masters are needed only on a BOW terminal. If they fail, a ZALVITRO terminal
-                    // can continue without BOW; otherwise the process is ended.
-                    if (!ReadNseMasters())
-                    {
-                        if (UtilityLoginDetails.GETInstance.IsZalvitroTerminal)
-                        {
-                            result = MessageBox.Show("Error in NSE masters, Do you wish to open terminal in ZALVITRO only environment?", "Error", MessageBoxButton.YesNo, MessageBoxImage.Error, MessageBoxResult.No);
-
-                            if (result == MessageBoxResult.Yes)
-                            {
-                                // These flags switch the session to ZALVITRO only and tell later code
-                                // to skip BOW.
-                                UtilityLoginDetails.GETInstance.IsZalvitroTerminal = true;
-                                UtilityLoginDetails.GETInstance.IsBowTerminal = false;
-                                UtilityLoginDetails.GETInstance.SkipBow = true;
-                            }
-                            else
-                            {
-                                // The companion process named by MainWindowVM.TALRELIAName is killed
-                                // before the current process, so it does not keep running alone.
-                                System.Diagnostics.Process talrelia = new System.Diagnostics.Process();
-                                talrelia = System.Diagnostics.Process.GetProcessesByName(MainWindowVM.TALRELIAName).FirstOrDefault();
-                                if (talrelia != null) { talrelia.Kill(); }
-                                System.Diagnostics.Process.GetCurrentProcess().Kill();
-                                //Close Exe
-                                talrelia = System.Diagnostics.Process.GetProcessesByName(MainWindowVM.ExeProcessName).FirstOrDefault();
-                                if (talrelia != null) { talrelia.Kill(); }
-                                System.Diagnostics.Process.GetCurrentProcess().Kill();
-                                return;
-                            }
-                        }
-                        else
-                        {
-                            System.Diagnostics.Process talrelia = new System.Diagnostics.Process();
-                            talrelia = System.Diagnostics.Process.GetProcessesByName(MainWindowVM.TALRELIAName).FirstOrDefault();
-                            if (talrelia != null) { talrelia.Kill(); }
-                            System.Diagnostics.Process.GetCurrentProcess().Kill();
-                            //Close Exe
-                            talrelia = System.Diagnostics.Process.GetProcessesByName(MainWindowVM.ExeProcessName).FirstOrDefault();
-                            if (talrelia != null) { talrelia.Kill(); }
-                            System.Diagnostics.Process.GetCurrentProcess().Kill();
-                            return;
-                        }
-                    }
-                }
+                // On a back-office terminal, the NSE masters too (a step of its own, as it asks
+                // through a WPF message box, which Mono can't load).
+                if (UtilityLoginDetails.GETInstance.IsBowAllowed && UtilityLoginDetails.GETInstance.IsBowTerminal && !ReadBowTerminalNseMasters())
+                    return;
                 CreateCommonINSTDictionary();
                 ReadSpotIndices();
                 ReadTotalSellMaster();
@@ -347,7 +305,7 @@ namespace CommonFrontEnd.SharedMemories
                 ReadMasterPrevSetlMas();
                 ReadSLBMasters();
                 ReadDefaul1CTPFile();
-                ReadCPMasters();
+                CommonFunctions.ScreenUpdate(ReadCPMasters);
                 ReadGSMASMMasters();
                 // The commodity dictionaries are created just before ReadCommodityMstMaster, which
                 // fills them.
@@ -366,6 +324,59 @@ namespace CommonFrontEnd.SharedMemories
                 ExceptionUtility.LogError(ex, -1, "");
             }
 
+        }
+
+        /// <summary>
+        /// The NSE masters of a back-office terminal; false when they fail and the process is ended.
+        /// </summary>
+        private static bool ReadBowTerminalNseMasters()
+        {
+            var result = MessageBoxResult.No;
+            // NSE masters are needed only on a BOW terminal. If they fail, a ZALVITRO terminal
+            // can continue without BOW; otherwise the process is ended.
+            if (!ReadNseMasters())
+            {
+                if (UtilityLoginDetails.GETInstance.IsZalvitroTerminal)
+                {
+                    result = MessageBox.Show("Error in NSE masters, Do you wish to open terminal in ZALVITRO only environment?", "Error", MessageBoxButton.YesNo, MessageBoxImage.Error, MessageBoxResult.No);
+
+                    if (result == MessageBoxResult.Yes)
+                    {
+                        // These flags switch the session to ZALVITRO only and tell later code
+                        // to skip BOW.
+                        UtilityLoginDetails.GETInstance.IsZalvitroTerminal = true;
+                        UtilityLoginDetails.GETInstance.IsBowTerminal = false;
+                        UtilityLoginDetails.GETInstance.SkipBow = true;
+                    }
+                    else
+                    {
+                        // The companion process named by MainWindowVM.TALRELIAName is killed
+                        // before the current process, so it does not keep running alone.
+                        System.Diagnostics.Process talrelia = new System.Diagnostics.Process();
+                        talrelia = System.Diagnostics.Process.GetProcessesByName(MainWindowVM.TALRELIAName).FirstOrDefault();
+                        if (talrelia != null) { talrelia.Kill(); }
+                        System.Diagnostics.Process.GetCurrentProcess().Kill();
+                        //Close Exe
+                        talrelia = System.Diagnostics.Process.GetProcessesByName(MainWindowVM.ExeProcessName).FirstOrDefault();
+                        if (talrelia != null) { talrelia.Kill(); }
+                        System.Diagnostics.Process.GetCurrentProcess().Kill();
+                        return false;
+                    }
+                }
+                else
+                {
+                    System.Diagnostics.Process talrelia = new System.Diagnostics.Process();
+                    talrelia = System.Diagnostics.Process.GetProcessesByName(MainWindowVM.TALRELIAName).FirstOrDefault();
+                    if (talrelia != null) { talrelia.Kill(); }
+                    System.Diagnostics.Process.GetCurrentProcess().Kill();
+                    //Close Exe
+                    talrelia = System.Diagnostics.Process.GetProcessesByName(MainWindowVM.ExeProcessName).FirstOrDefault();
+                    if (talrelia != null) { talrelia.Kill(); }
+                    System.Diagnostics.Process.GetCurrentProcess().Kill();
+                    return false;
+                }
+            }
+            return true;
         }
 
         /// <summary>

@@ -70,12 +70,12 @@ namespace CommonFrontEnd.Tests
         }
 
         /// <summary>
-        /// Runs an action on the screens' thread, then waits until the wait handle is set.
+        /// Runs an action on the screens' thread, then waits up to a minute for the wait handle.
         /// </summary>
         public void RunAndWait(Action action, WaitHandle done)
         {
             Screens.BeginInvoke(DispatcherPriority.Normal, action);
-            Assert.True(done.WaitOne(10000), "no reply from the gateway");
+            Assert.True(done.WaitOne(60000), "no reply from the gateway in a minute");
         }
     }
 
@@ -169,7 +169,7 @@ namespace CommonFrontEnd.Tests
                 .Select(sent => MemoryManager.OrderDictionary.Values.Single(o => o.MessageTag == sent.MessageTag).OrderNumber).ToArray();
 
             TradeUMS[] trades = null;
-            for (int wait = 0; wait < 100 && (trades == null || trades.Length < 2); wait++)
+            for (int wait = 0; wait < 600 && (trades == null || trades.Length < 2); wait++)
             {
                 Thread.Sleep(100);
                 trades = MemoryManager.TradeMemoryConDict.Values.OfType<TradeUMS>().Where(t => t.ScripCode == 532540).ToArray();

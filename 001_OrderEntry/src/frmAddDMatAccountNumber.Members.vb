@@ -5,19 +5,30 @@ Partial Public Class frmAddDMatAccountNumber
 
     Friend Const ADD_SUCCESS As String = "ADD_SUCCESS"
 
-    Friend Shared CAccountNumber As Object
+    ''' <summary>The names of the list's columns, which the requests send as their field names (not in the tree: placeholders made from their names).</summary>
+    Friend Const CAccountNumber As String = "CAccountNumber"
 
-    Friend Shared CDosAccountId As Object
+    Friend Const CDosAccountId As String = "CDosAccountId"
 
-    Friend Shared CDosAccountNo As Object
+    Friend Const CDosAccountNo As String = "CDosAccountNo"
 
-    Friend Shared CIsMainDmat As Object
+    Friend Const CIsMainDmat As String = "CIsMainDmat"
 
     Friend Const EDIT_SUCCESS As String = "EDIT_SUCCESS"
 
-    Friend Const EMPTY_STRING As String = "EMPTY_STRING"
+    Friend Const EMPTY_STRING As String = Constants.General.EMPTY_STRING
 
-    Friend Shared enuParamIndex As Object
+    ''' <summary>
+    ''' The slots of a request's values, sent beside the column names: the account, the operation
+    ''' (1 list, 2 add, 3 change, 4 delete) and its fields; the last two slots are the session's.
+    ''' </summary>
+    Friend Enum enuParamIndex
+        UserId = 0
+        Operation = 1
+        Field1 = 2
+        Field2 = 3
+        Field3 = 4
+    End Enum
 
     Friend Const RECORD_SEPARATOR As String = "RECORD_SEPARATOR"
 

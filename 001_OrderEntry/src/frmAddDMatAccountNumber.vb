@@ -111,7 +111,7 @@ Public Class frmAddDMatAccountNumber
         Else
             grpAdd.Visible = True
             ' Only the first checked row is taken, even when several are checked.
-            txtAccountNumber.Text = lstListView.CheckedItems(0).SubItems(1).Text
+            txtAccountNumber.Text = lstListView.CheckedItems(0).SubItems(enuColumns.AccountNumber).Text
             ' Edit shares Add's position, so bringing it forward hides Add until the next switch.
             btnEditAccountNo.BringToFront()
             btnAddAccountNo.SendToBack()

@@ -3,50 +3,57 @@
 ''' </summary>
 Partial Public Class frmDownloadPaymentRelease
 
-    Friend Shared BankId As Object
+    ''' <summary>
+    ''' The window's texts: the names and texts of its controls, its messages, the download's
+    ''' servlet (URLpdt) and the request's name of the bank (BankId). They are not in the tree:
+    ''' each is a placeholder made from its own name.
+    ''' </summary>
+    Friend Const BankId As String = "BankId"
 
-    Friend Shared CErrorCreatePDF As Object
+    Friend Const CErrorCreatePDF As String = "CErrorCreatePDF"
 
-    Friend Shared CErrorDownloadCapital As Object
+    Friend Const CErrorDownloadCapital As String = "CErrorDownloadCapital"
 
-    Friend Shared CErrorGetDownloadCapital As Object
+    Friend Const CErrorGetDownloadCapital As String = "CErrorGetDownloadCapital"
 
-    Friend Shared CPayCapital As Object
+    Friend Const CPayCapital As String = "CPayCapital"
 
-    Friend Shared CPayDate As Object
+    Friend Const CPayDate As String = "CPayDate"
 
-    Friend Shared EBank As Object
+    Friend Const EBank As String = "EBank"
 
-    Friend Shared eBank_ As Object
+    Friend Const eBank_ As String = "eBank_"
 
-    Friend Shared eBankError As Object
+    Friend Const eBankError As String = "eBankError"
 
-    Friend Shared ebtnDownload As Object
+    Friend Const ebtnDownload As String = "ebtnDownload"
 
-    Friend Shared ecboBank As Object
+    Friend Const ecboBank As String = "ecboBank"
 
-    Friend Shared eCurrency As Object
+    Friend Const eCurrency As String = "eCurrency"
 
-    Friend Shared edownloadDate As Object
+    Friend Const edownloadDate As String = "edownloadDate"
 
-    Friend Shared eFileSaved As Object
+    Friend Const eFileSaved As String = "eFileSaved"
 
     Friend Const EFont As String = GUI.Constants.MY_FONT
 
-    Friend Shared EFrmDownloadPaymentRelease As Object
+    Friend Const EFrmDownloadPaymentRelease As String = "EFrmDownloadPaymentRelease"
 
-    Friend Shared egetPayment As Object
+    Friend Const egetPayment As String = "egetPayment"
 
-    Friend Shared eNoDate As Object
+    Friend Const eNoDate As String = "eNoDate"
 
-    Friend Shared etxtCarritgeReturn As Object
+    ''' <summary>The line break between the names of the files saved.</summary>
+    Friend Const etxtCarritgeReturn As String = Constants.General.NEW_LINE
 
-    Friend Shared mEmpty As Object
+    Friend Const mEmpty As String = Constants.General.EMPTY_STRING
 
     Friend Const PDF As String = "PDF"
 
-    Friend Shared SlashChar As Object
+    ''' <summary>The separator of the folder and the file's name.</summary>
+    Friend Const SlashChar As String = Constants.General.SEPARATOR_BACKSLASH
 
-    Friend Shared URLpdt As Object
+    Friend Const URLpdt As String = "URLpdt"
 
 End Class

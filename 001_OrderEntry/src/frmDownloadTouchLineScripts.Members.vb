@@ -5,7 +5,18 @@ Partial Class frmDownloadTouchLineScripts
 
     Friend Const ApplicationName As String = "ApplicationName"
 
-    Friend BOLTPlusAutoTraderObjectCollection As Object
+    ''' <summary>The session's objects that the screen reads: the user's market watches, as the login keeps them.</summary>
+    Friend ReadOnly BOLTPlusAutoTraderObjectCollection As New SessionObjects
+
+    Friend NotInheritable Class SessionObjects
+        ''' <summary>The market watches of the login (Globals.gcolMarketWatch), made empty when the user has none.</summary>
+        Public ReadOnly Property colMarketWatch As ZALRORO.LocalMarketWatch.MarketWatchCollection
+            Get
+                If 큕.Globals.gcolMarketWatch Is Nothing Then 큕.Globals.gcolMarketWatch = New ZALRORO.LocalMarketWatch.MarketWatchCollection()
+                Return 큕.Globals.gcolMarketWatch
+            End Get
+        End Property
+    End Class
 
     Friend Const CErrorGetTouchLine As String = "CErrorGetTouchLine"
 
@@ -23,10 +34,12 @@ Partial Class frmDownloadTouchLineScripts
 
     Friend Const ETOUCHLINEFILE As String = "ETOUCHLINEFILE"
 
-    Friend mEmpty As Object
+    Friend Const mEmpty As String = Constants.General.EMPTY_STRING
 
-    Friend Function SendStatusRequest(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing, Optional ByVal p4 As Object = Nothing, Optional ByVal p5 As Object = Nothing, Optional ByVal p6 As Object = Nothing, Optional ByVal p7 As Object = Nothing) As Object
-        Return Nothing
+    ''' <summary>The program's request routine (GetDataFromServer), under the name the screen calls it by.</summary>
+    Friend Function SendStatusRequest(ByVal pstrServlet As String, ByVal pstrParameters() As String, ByVal pstrValues() As String, ByVal pblnSecure As Boolean,
+                                      ByVal pobjDelegate As [Delegate], ByVal pblnIsOrderBook As Boolean, ByVal pstrOrderNumber As String) As String
+        Return GetDataFromServer(pstrServlet, pstrParameters, pstrValues, pblnSecure, pobjDelegate, pblnIsOrderBook, pstrOrderNumber)
     End Function
 
     Friend Const TOUCHLINEFILENAME As String = "TOUCHLINEFILENAME"

@@ -3,7 +3,23 @@
 ''' </summary>
 Partial Class frmListSLBOI
 
-    Friend cFastradeController As Object
+    ''' <summary>The program's controller as the screen reads it: the request routine and the title of its messages.</summary>
+    Friend ReadOnly cFastradeController As New FastradeController
+
+    Friend NotInheritable Class FastradeController
+        ''' <summary>The program's request routine (GetDataFromServer).</summary>
+        Public Function GetResponse(ByVal pstrServlet As String, ByVal pstrParameters() As String, ByVal pstrValues() As String, ByVal pblnSecure As Boolean,
+                                    ByVal pobjDelegate As [Delegate], ByVal pblnIsOrderBook As Boolean, ByVal pstrOrderNumber As String) As String
+            Return GetDataFromServer(pstrServlet, pstrParameters, pstrValues, pblnSecure, pobjDelegate, pblnIsOrderBook, pstrOrderNumber)
+        End Function
+
+        ''' <summary>The main window's title, which the program's messages carry.</summary>
+        Public ReadOnly Property MainForm As String
+            Get
+                Return gstrMyTitle
+            End Get
+        End Property
+    End Class
 
     ''' <summary>
     ''' The texts of the window's request and reply. They are not in the tree: each is a

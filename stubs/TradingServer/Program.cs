@@ -107,6 +107,7 @@ namespace TradingServer
             AddAccountServlets();
             AddBasketServlets();
             AddExerciseServlets();
+            AddDownloadServlets();
             market.Changed += Publish;
         }
 
@@ -126,6 +127,7 @@ namespace TradingServer
         partial void AddAccountServlets();
         partial void AddBasketServlets();
         partial void AddExerciseServlets();
+        partial void AddDownloadServlets();
 
         public void Start(int port)
         {
@@ -148,18 +150,21 @@ namespace TradingServer
         void Answer(HttpListenerContext context)
         {
             string reply;
+            byte[] file = null;
             try
             {
                 var request = Read(context.Request);
                 string path = Uri.UnescapeDataString(context.Request.Url.AbsolutePath);
                 var servlet = servlets.Keys.Where(k => k.Length > 0 && path.EndsWith(k, StringComparison.Ordinal)).OrderByDescending(k => k.Length).FirstOrDefault();
+                var served = files.Keys.FirstOrDefault(k => path.EndsWith(k, StringComparison.Ordinal));
+                if (served != null) file = files[served](request);
                 reply = servlet == null ? Failed + "|Unknown request " + path : servlets[servlet](request);
             }
             catch (Exception ex)
             {
                 reply = Failed + "|" + ex.Message;
             }
-            byte[] bytes = Encoding.UTF8.GetBytes(reply);
+            byte[] bytes = file ?? Encoding.UTF8.GetBytes(reply);
             context.Response.ContentType = "text/plain; charset=utf-8";
             context.Response.ContentLength64 = bytes.Length;
             context.Response.OutputStream.Write(bytes, 0, bytes.Length);

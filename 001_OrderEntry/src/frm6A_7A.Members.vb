@@ -15,15 +15,50 @@ Partial Class frm6A_7A
         End Class
     End Class
 
-    Friend BOWeb As Object
+    ''' <summary>
+    ''' The session as the window reads it: the login details, the masters' equity symbols and
+    ''' scrips, the program's list of open windows and its request routine.
+    ''' </summary>
+    Friend NotInheritable Class BOWeb
+        Friend Shared ReadOnly Property GetLoginDetailsWithTypeFamilyCode As Utilities.UtilitiesHelper.UtilityLoginDetails
+            Get
+                Return gobjUtilityLoginDetails
+            End Get
+        End Property
 
-    Friend NotInheritable Class DropDownCombo
-        Public Shared OATS_Cust_Type_Institutional As Object
-        Public Shared OATS_Cust_Type_Retail_Text As Object
+        ''' <summary>The symbols of the ZALVITRO equity market in the masters.</summary>
+        Friend Shared ReadOnly Property ScripChoices As String()
+            Get
+                Return gobjUtilityScript.GetScriptSymbols(CInt(General.EX_ZALVITRO_VALUE), CInt(General.MKT_EQUITY_VALUE))
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property Forms_Names As List(Of GUI.cmpForm)
+            Get
+                Return Settings.lstOpenForms
+            End Get
+        End Property
+
+        ''' <summary>The masters' scrips.</summary>
+        Friend NotInheritable Class MemBoard
+            ''' <summary>
+            ''' The scrip of a symbol in an exchange's market; the market holds one segment's scrips,
+            ''' so the segment narrows nothing.
+            ''' </summary>
+            Friend Shared Function GetScript(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrSymbol As String, ByVal pstrSegment As String) As Utilities.IScript
+                Return gobjUtilityScript.GetScript(pintExchangeId, pintMarketId, pstrSymbol, "", "", "", "", "")
+            End Function
+        End Class
+
+        Friend Shared Function Send(ByVal pstrServlet As String, ByVal pstrParameters() As String, ByVal pstrValues() As String, ByVal pblnSecure As Boolean, ByVal pobjDelegate As [Delegate], ByVal pblnIsOrderBook As Boolean, ByVal pstrOrderNumber As String) As String
+            Return modMDI.GetDataFromServer(pstrServlet, pstrParameters, pstrValues, pblnSecure, pobjDelegate, pblnIsOrderBook, pstrOrderNumber)
+        End Function
     End Class
 
-    Friend NotInheritable Class DropDownContract
-        Public Const AllOrNone As String = "AllOrNone"
+    ''' <summary>The customer type texts of the delivery list (not in the tree: placeholders of their names).</summary>
+    Friend NotInheritable Class DropDownCombo
+        Public Const OATS_Cust_Type_Institutional As String = "OATS_Cust_Type_Institutional"
+        Public Const OATS_Cust_Type_Retail_Text As String = "OATS_Cust_Type_Retail_Text"
     End Class
 
     Friend NotInheritable Class GeneralInformation
@@ -47,8 +82,8 @@ Partial Class frm6A_7A
     End Class
 
     Friend NotInheritable Class RadioOptions
-        Public Shared N As Object
-        Public Shared Y As Object
+        Public Const N As String = "N"
+        Public Const Y As String = "Y"
     End Class
 
     Friend Const Segment As String = "Segment"

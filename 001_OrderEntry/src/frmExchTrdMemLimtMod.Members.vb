@@ -1,50 +1,56 @@
 ''' <summary>
-''' Members that the files of frmExchTrdMemLimtMod use and no file declares.
+''' Members that the files of frmExchTrdMemLimtMod use and no file declares. The servlets, parameter
+''' names, member types and messages are not in the tree: each is a placeholder made from its name.
 ''' </summary>
 Partial Public Class frmExchTrdMemLimtMod
 
-    Friend Shared cmeMemberType As Object
+    ''' <summary>The member type of a limit viewed, the one a limit is set for.</summary>
+    Friend Shared ReadOnly Property cmeMemberType As String
+        Get
+            Return strCMEMemberType
+        End Get
+    End Property
 
-    Friend Shared ExchTrdMemClrLmt As Object
+    Friend Const ExchTrdMemClrLmt As String = "ExchTrdMemClrLmt"
 
-    Friend Shared ExchTrdMemSetCltLimit As Object
+    Friend Const ExchTrdMemSetCltLimit As String = "ExchTrdMemSetCltLimit"
 
-    Friend Shared strCB As Object
+    Friend Const strCB As String = "strCB"
 
-    Friend Shared strClrLimitValue As Object
+    Friend Const strClrLimitValue As String = "strClrLimitValue"
 
-    Friend Shared strCmElmMarginFlag As Object
+    Friend Const strCmElmMarginFlag As String = "strCmElmMarginFlag"
 
-    Friend Shared strCMEMemberType As Object
+    Friend Const strCMEMemberType As String = "strCMEMemberType"
 
-    Friend Shared strDefaultGroupCode As Object
+    Friend Const strDefaultGroupCode As String = "strDefaultGroupCode"
 
-    Friend Shared strDot As Object
+    Friend Const strDot As String = "."
 
-    Friend Shared strEmpty As Object
+    Friend Shared ReadOnly strEmpty As String = String.Empty
 
-    Friend Shared strExchangeSetLimit As Object
+    Friend Const strExchangeSetLimit As String = "strExchangeSetLimit"
 
-    Friend Shared strFalse As Object
+    Friend Shared ReadOnly strFalse As String = Boolean.FalseString
 
-    Friend Shared strLimitValue As Object
+    Friend Const strLimitValue As String = "strLimitValue"
 
-    Friend Shared strMemberCodes As Object
+    Friend Const strMemberCodes As String = "strMemberCodes"
 
-    Friend Shared strMemberTypeTM As Object
+    Friend Const strMemberTypeTM As String = "strMemberTypeTM"
 
-    Friend Shared strPrompClientCode As Object
+    Friend Const strPrompClientCode As String = "strPrompClientCode"
 
-    Friend Shared strPromptForNewLimit As Object
+    Friend Const strPromptForNewLimit As String = "strPromptForNewLimit"
 
-    Friend Shared strPropMemberType As Object
+    Friend Const strPropMemberType As String = "strPropMemberType"
 
-    Friend Shared strTmCode As Object
+    Friend Const strTmCode As String = "strTmCode"
 
-    Friend Shared strTmGrpCode As Object
+    Friend Const strTmGrpCode As String = "strTmGrpCode"
 
-    Friend Shared strTrue As Object
+    Friend Shared ReadOnly strTrue As String = Boolean.TrueString
 
-    Friend Shared strValuesInLakhs As Object
+    Friend Const strValuesInLakhs As String = "strValuesInLakhs"
 
 End Class

@@ -5,7 +5,11 @@ Partial Class frmListFormula
 
     Friend Const AppName As String = "AppName"
 
-    Friend Const FetchNSaveValueToZALRORO As String = "FetchNSaveValueToZALRORO"
+    ''' <summary>
+    ''' Whether the formulas are kept in the local database: the program keeps no local copy of the
+    ''' screens' data (as the books' HasDatabaseSettings), so they are read from the server.
+    ''' </summary>
+    Friend Const FetchNSaveValueToZALRORO As Boolean = False
 
     Friend gConF As Object
 
@@ -15,7 +19,11 @@ Partial Class frmListFormula
 
     Friend gSQLWhereClause As Object
 
-    Friend Sub InheritFormsFonts(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
+    ''' <summary>The controls of a panel in the window's font at the size given.</summary>
+    Friend Sub InheritFormsFonts(ByVal pobjPanel As Control, ByVal pdecFontSize As Decimal)
+        For Each lobjControl As Control In pobjPanel.Controls
+            lobjControl.Font = New Font(Font.FontFamily, CSng(pdecFontSize))
+        Next
     End Sub
 
     ''' <summary>

@@ -3,15 +3,34 @@
 ''' </summary>
 Partial Public Class frmUserExchangeIdentifier
 
-    Friend Shared DefaultExchange As Object
+    ''' <summary>The user's default exchange (the login's settings).</summary>
+    Friend Shared ReadOnly Property DefaultExchange As String
+        Get
+            Return gstrDefaultExchange
+        End Get
+    End Property
 
-    Friend Const IS_FOW As String = "IS_FOW"
+    Friend Const IS_FOW As Boolean = False
 
-    Friend Shared isMDI As Object
+    ''' <summary>Whether the window is a child of the main window, whose search window then joins it there.</summary>
+    Friend ReadOnly Property isMDI As Boolean
+        Get
+            Return IsMdiChild
+        End Get
+    End Property
 
-    Friend Shared Sub ResizeForm(ByVal ParamArray args() As Object)
+    ''' <summary>The controls of a panel in the window's font at the size given.</summary>
+    Friend Sub ResizeForm(ByVal pobjPanel As Control, ByVal pdecFontSize As Decimal)
+        For Each lobjControl As Control In pobjPanel.Controls
+            lobjControl.Font = New Font(Font.FontFamily, CSng(pdecFontSize))
+        Next
     End Sub
 
-    Friend Shared UtilityEMS As Object
+    ''' <summary>The session's exchanges, markets and segments.</summary>
+    Friend Shared ReadOnly Property UtilityEMS As Utilities.UtilitiesHelper.UtilityEMS
+        Get
+            Return gobjUtilityEMS
+        End Get
+    End Property
 
 End Class

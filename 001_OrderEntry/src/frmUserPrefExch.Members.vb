@@ -3,21 +3,37 @@
 ''' </summary>
 Partial Public Class frmUserPrefExch
 
-    Friend Shared BaseWebApplication As Object
+    ''' <summary>The session's application data (the login details) and the parameter names of its requests.</summary>
+    Friend NotInheritable Class BaseWebApplication
+        Friend NotInheritable Class DBConnect
+            Friend Shared ReadOnly Property ApplicationData As Utilities.UtilitiesHelper.UtilityLoginDetails
+                Get
+                    Return gobjUtilityLoginDetails
+                End Get
+            End Property
+        End Class
 
-    Friend Const EX_NSE As String = "EX_NSE"
+        Friend NotInheritable Class Constants
+            Friend NotInheritable Class DBConstants
+                Public Const MKTEXCHPARAMNAME As String = "MKTEXCHPARAMNAME"
+            End Class
+        End Class
+    End Class
 
-    Friend Const EX_NSE_VALUE As String = "EX_NSE_VALUE"
+    ''' <summary>The exchanges and markets under the names the window reads them by.</summary>
+    Friend Shared ReadOnly EX_NSE As String = Global.Constants.General.EX_NSE
 
-    Friend Const EX_ZALVITRO As String = "EX_ZALVITRO"
+    Friend Const EX_NSE_VALUE As String = Global.Constants.General.EX_NSE_VALUE
 
-    Friend Const EX_ZALVITRO_VALUE As String = "EX_ZALVITRO_VALUE"
+    Friend Shared ReadOnly EX_ZALVITRO As String = Global.Constants.General.EX_ZALVITRO
 
-    Friend Const MKT_CURRENCY_VALUE As String = "MKT_CURRENCY_VALUE"
+    Friend Const EX_ZALVITRO_VALUE As String = Global.Constants.General.EX_ZALVITRO_VALUE
 
-    Friend Const MKT_DERIVATIVE_VALUE As String = "MKT_DERIVATIVE_VALUE"
+    Friend Const MKT_CURRENCY_VALUE As String = Global.Constants.General.MKT_CURRENCY_VALUE
 
-    Friend Const MKT_EQUITY_VALUE As String = "MKT_EQUITY_VALUE"
+    Friend Const MKT_DERIVATIVE_VALUE As String = Global.Constants.General.MKT_DERIVATIVE_VALUE
+
+    Friend Const MKT_EQUITY_VALUE As String = Global.Constants.General.MKT_EQUITY_VALUE
 
     Friend NotInheritable Class ApplicationFontSettings
         Public Const WB_ENABLED As String = "WB_ENABLED"

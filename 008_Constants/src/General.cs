@@ -1031,7 +1031,8 @@ namespace Constants
         public const String NET_QTY_SP1_COLUMN = "NET_QTY_SP1_COLUMN";
         public const String NET_QTY_VALUE_COLUMN = "1";
         public const String NEW_ROW = "NEW_ROW";
-        public const String NONE = "NONE";
+        /// <summary>No text: an empty box, a filter left unset.</summary>
+        public const String NONE = "";
         public const String NONE_VALUE = "0";
         public const String NOT_AVILABLE = "NA";
         public const String NO_RECORD_FOUND = "NO_RECORD_FOUND";

@@ -49,6 +49,8 @@ namespace TradingServer
         /// <summary>The login's message field when there is no message: the client's StringTable.EmptyText, likewise its placeholder.</summary>
         const string NoMessage = "EmptyText";
         const string Ok = General.SUCCESS_FLAG, Failed = "1";
+        /// <summary>The login id of the server's administrator, who manages the users (when given on the command line).</summary>
+        const string Admin = "ADMIN";
 
         /// <summary>Exchange id, name and its markets with their segments ("market^segment^segment").</summary>
         static readonly string[][] Exchanges =
@@ -107,6 +109,7 @@ namespace TradingServer
             AddAccountServlets();
             AddBasketServlets();
             AddExerciseServlets();
+            AddUserAdminServlets();
             market.Changed += Publish;
         }
 
@@ -126,6 +129,7 @@ namespace TradingServer
         partial void AddAccountServlets();
         partial void AddBasketServlets();
         partial void AddExerciseServlets();
+        partial void AddUserAdminServlets();
 
         public void Start(int port)
         {
@@ -225,7 +229,7 @@ namespace TradingServer
             // Record 1: user id | login key | first name | last name | back-office id | user type |
             // - | local-db flags | speculative | pro client | client code | institutional | rights |
             // - | MTM admin | exchange^category^market | dealer certificates.
-            records.Add(string.Join("|", session.UserId, session.Key, loginId, "", loginId, UserBean.USER_TYPE_NORMAL, "0",
+            records.Add(string.Join("|", session.UserId, session.Key, loginId, "", loginId, loginId == Admin ? UserBean.USER_TYPE_ADMINISTRATOR : UserBean.USER_TYPE_NORMAL, "0",
                 "False", "False", "False", "False", loginId, "False", "0", "0", "N", "1^1^1", ""));
             records.Add(SavedWatchesRecord(session));   // market watches saved for the user
             records.Add(DefaultWatchRecord(session));   // default market watch
@@ -251,7 +255,7 @@ namespace TradingServer
             records.Add("0");                         // not read
             records.Add("1");                         // server build
             records.Add("0");                         // not read
-            records.Add("|||N");                      // admin prefix | code | type | exchange-rights flag
+            records.Add("|" + Admin + "||N");         // admin prefix | code | type | exchange-rights flag
             records.Add("Stand-in trading server");   // company name
             records.Add("N");                         // not DMA
             records.Add("N|N");                       // option chain | after-market orders

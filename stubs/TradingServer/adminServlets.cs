@@ -1,5 +1,5 @@
 // The requests of the main program's report and administration screens: the user audit report
-// (every login kept with its session), the roles and the actions each allows or refuses, a user's account at each depository, and the records that the
+// (every login kept with its session), the roles and the actions each allows or refuses, the users of each role, a user's account at each depository, and the records that the
 // administration pages keep on the server (IP address ranges ...): each record is the fields the page sent, under the page's own
 // names, kept in memory, listed, fetched back for editing, changed and deleted.
 using System;
@@ -35,9 +35,11 @@ namespace TradingServer
             public long Id;
             public string Name, CreatedBy;
             public List<string[]> Actions = new List<string[]>();
+            /// <summary>The role's users: association id, user id.</summary>
+            public readonly List<string[]> Users = new List<string[]>();
         }
         readonly List<Role> roles = new List<Role>();
-        long lastRoleAction;
+        long lastRoleAction, lastRoleUser;
 
         partial void AddReportAndAdminServlets()
         {
@@ -47,7 +49,13 @@ namespace TradingServer
             servlets[ListRightLimits.SERVELET_NAME_LIST_RIGHT_LIMITS] = ListRightsLimits;
             servlets[ActionBean.SERVLET_GET_ACTIONS] = r => r.Session == null ? Failed + "|Not logged in"
                 : Ok + "|~" + string.Join("|", Actions.Select(a => a[0])) + "~" + string.Join("|", Actions.Select(a => a[1]));
-            servlets[RoleBean.SERVLET_LIST_ROLES] = ListRoles;
+            servlets[RoleBean.SERVLET_LIST_ROLES] = r => ListRoles(r, r.Named(AccesscontrolConstants.PARAMROLENAME));
+            // The roles and users window names its parameters through the program's hidden texts:
+            // its requests are read by position.
+            servlets[UserRoleBean.SERVLET_GET_SEARCH_ROLES] = r => ListRoles(r, r.At(0));
+            servlets[UserRoleBean.SERVLET_GET_SEARCH_USERS] = SearchUsers;
+            servlets[UserRoleBean.SERVLET_VIEW_USERROLES] = RoleUsers;
+            servlets[UserRoleBean.SERVLET_SAVE_ROLE_USERS] = SaveRoleUsers;
             // The groups whose name holds the text sent (the group search's only field): three
             // records before the rows, each row id | name.
             servlets["AGGROUPS"] = r => r.Session == null ? Failed + "|Not logged in"
@@ -114,14 +122,59 @@ namespace TradingServer
 
         // The roles whose name holds the text sent: status | message | count, then the ids in one
         // record and the names in the next.
-        string ListRoles(Request r)
+        string ListRoles(Request r, string text)
         {
             if (r.Session == null) return Failed + "|Not logged in";
-            string text = r.Named(AccesscontrolConstants.PARAMROLENAME).Trim();
+            text = text.Trim();
             lock (roles)
             {
                 var found = roles.Where(x => x.Name.IndexOf(text, StringComparison.OrdinalIgnoreCase) >= 0).ToList();
                 return Ok + "||" + found.Count + "~" + string.Join("|", found.Select(x => x.Id)) + "~" + string.Join("|", found.Select(x => x.Name));
+            }
+        }
+
+        /// <summary>The server's users (user id, login id) whose login id holds the text.</summary>
+        List<string[]> Users(string text) => passwords.Keys.Select((login, i) => new[] { (1001 + i).ToString(), login })
+            .Where(u => u[1].IndexOf(text.Trim(), StringComparison.OrdinalIgnoreCase) >= 0).ToList();
+
+        // The users found by the text sent (its login id, back-office id or name, which are one
+        // here): status | message | count, then the ids in one record and the names in the next.
+        string SearchUsers(Request r)
+        {
+            if (r.Session == null) return Failed + "|Not logged in";
+            var found = Users(r.At(0));
+            return Ok + "||" + found.Count + "~" + string.Join("|", found.Select(u => u[0])) + "~" + string.Join("|", found.Select(u => u[1]));
+        }
+
+        // The users of a role (position 0) found by the text sent (position 1, all when empty):
+        // status | message | count, then each association id | user id | name | row state.
+        string RoleUsers(Request r)
+        {
+            if (r.Session == null) return Failed + "|Not logged in";
+            var users = Users(r.At(1));
+            lock (roles)
+            {
+                var role = roles.FirstOrDefault(x => x.Id.ToString() == r.At(0).Trim());
+                if (role == null) return Failed + "|No role " + r.At(0);
+                var found = role.Users.Select(u => new[] { u[0], u[1], users.Where(x => x[0] == u[1]).Select(x => x[1]).FirstOrDefault() }).Where(u => u[2] != null).ToList();
+                return string.Join("~", new[] { Ok + "||" + found.Count }.Concat(found.Select(u => string.Join("|", u[0], u[1], u[2], "0"))));
+            }
+        }
+
+        // Gives a role (position 0) the users named in the ids added (position 1) and takes those
+        // named in the ids removed (position 2) from it.
+        string SaveRoleUsers(Request r)
+        {
+            if (r.Session == null) return Failed + "|Not logged in";
+            Func<string, List<string>> named = ids => Users("").Select(u => u[0]).Where(ids.Contains).ToList();
+            lock (roles)
+            {
+                var role = roles.FirstOrDefault(x => x.Id.ToString() == r.At(0).Trim());
+                if (role == null) return Failed + "|No role " + r.At(0);
+                var removed = named(r.At(2));
+                role.Users.RemoveAll(u => removed.Contains(u[1]));
+                foreach (var user in named(r.At(1)).Where(u => !role.Users.Any(x => x[1] == u))) role.Users.Add(new[] { (++lastRoleUser).ToString(), user });
+                return Ok + "|Users of role " + role.Name + " saved";
             }
         }
 

@@ -11,7 +11,7 @@ Imports System.Windows.Forms
 Public NotInheritable Class ProgramRun
 
     ''' <summary>
-    ''' The stand-in trading server (stubs/TradingServer) on a free port with the user DEMO, and the
+    ''' The stand-in trading server (stubs/TradingServer) on a free port with the users DEMO and ADMIN (the administrator), and the
     ''' program's start files (its connection settings and ports, pointed at that port, and its
     ''' databases) in the start-up folder where the program reads them. What is put there is removed
     ''' afterwards, with the user's folder that the login makes.
@@ -31,7 +31,7 @@ Public NotInheritable Class ProgramRun
             Port = lintPort
             lobjListener.Stop()
             Dim lstrHere As String = Path.GetDirectoryName(GetType(ProgramRun).Assembly.Location)
-            mobjServer = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(lstrHere, "TradingServer.exe") & """ " & lintPort & " DEMO:demo123") With {.UseShellExecute = False})
+            mobjServer = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(lstrHere, "TradingServer.exe") & """ " & lintPort & " DEMO:demo123 ADMIN:admin123") With {.UseShellExecute = False})
             For lintTry As Integer = 1 To 100
                 Try
                     Using lobjClient As New TcpClient("127.0.0.1", lintPort)
@@ -58,7 +58,7 @@ Public NotInheritable Class ProgramRun
                     File.WriteAllText(Path.Combine(lstrHere, lstrFile), File.ReadAllText(Path.Combine(lstrHere, lstrFile)).Replace(":18080", ":" & lintPort))
                 Next
             End If
-            mobjAdded.Add(Path.Combine(Application.StartupPath, "1001"))
+            mobjAdded.Add(Path.Combine(Application.StartupPath, "1001")) : mobjAdded.Add(Path.Combine(Application.StartupPath, "1002"))
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose
@@ -293,9 +293,9 @@ Public NotInheritable Class ProgramRun
             Return True
         End Function
 
-        Public Function Run() As List(Of String)
+        Public Function Run(Optional ByVal pstrLoginId As String = "DEMO", Optional ByVal pstrPassword As String = "demo123") As List(Of String)
             Using New ProgramRun.StandInSetup()
-                ProgramRun.LogIn("DEMO", "demo123", False, AddressOf Tick)
+                ProgramRun.LogIn(pstrLoginId, pstrPassword, False, AddressOf Tick)
             End Using
             Xunit.Assert.True(mstrFailure Is Nothing, mstrFailure & " (messages: " & String.Join(" / ", Messages) & ")")
             Return Messages

@@ -491,9 +491,10 @@ Namespace My.Resources
             End Get
         End Property
 
+        ''' <summary>The empty text, which the exchange limit's boxes start with (their values are read as numbers).</summary>
         Friend ReadOnly Property strEmpty() As String
             Get
-                Return "strEmpty"
+                Return String.Empty
             End Get
         End Property
 

@@ -21,171 +21,172 @@ Partial Public Class frmUser
     Friend Shared Sub ClearUserProfileControls(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Shared cp_CheckPTSTIntraAutoSQ As Object
+    ''' <summary>The permission check boxes of the MTF and PTST tabs and the deposit preference boxes, made with the window.</summary>
+    Friend WithEvents cp_CheckPTSTIntraAutoSQ As New GUI.cmpCheckbox
 
-    Friend Shared cp_CheckPTSTIntraBonds As Object
+    Friend WithEvents cp_CheckPTSTIntraBonds As New GUI.cmpCheckbox
 
-    Friend Shared cp_CheckPTSTIntraCDS As Object
+    Friend WithEvents cp_CheckPTSTIntraCDS As New GUI.cmpCheckbox
 
-    Friend Shared cp_CheckPTSTIntraComm As Object
+    Friend WithEvents cp_CheckPTSTIntraComm As New GUI.cmpCheckbox
 
-    Friend Shared cp_CheckPTSTIntraCT As Object
+    Friend WithEvents cp_CheckPTSTIntraCT As New GUI.cmpCheckbox
 
-    Friend Shared cp_CheckPTSTIntraCT_AUD As Object
+    Friend WithEvents cp_CheckPTSTIntraCT_AUD As New GUI.cmpCheckbox
 
-    Friend Shared cp_CheckPTSTIntraCT_CAD As Object
+    Friend WithEvents cp_CheckPTSTIntraCT_CAD As New GUI.cmpCheckbox
 
-    Friend Shared cp_CheckPTSTIntraCT_USD As Object
+    Friend WithEvents cp_CheckPTSTIntraCT_USD As New GUI.cmpCheckbox
 
-    Friend Shared cp_CheckPTSTIntraDer As Object
+    Friend WithEvents cp_CheckPTSTIntraDer As New GUI.cmpCheckbox
 
-    Friend Shared cp_CheckPTSTIntraEq As Object
+    Friend WithEvents cp_CheckPTSTIntraEq As New GUI.cmpCheckbox
 
-    Friend Shared cp_CheckPTSTIntraFO As Object
+    Friend WithEvents cp_CheckPTSTIntraFO As New GUI.cmpCheckbox
 
-    Friend Shared cp_CheckPTSTIntraIC As Object
+    Friend WithEvents cp_CheckPTSTIntraIC As New GUI.cmpCheckbox
 
-    Friend Shared cp_CheckPTSTIntraIPO As Object
+    Friend WithEvents cp_CheckPTSTIntraIPO As New GUI.cmpCheckbox
 
-    Friend Shared cp_CheckPTSTIntraMCX As Object
+    Friend WithEvents cp_CheckPTSTIntraMCX As New GUI.cmpCheckbox
 
-    Friend Shared cp_CheckPTSTIntraMF As Object
+    Friend WithEvents cp_CheckPTSTIntraMF As New GUI.cmpCheckbox
 
-    Friend Shared cp_CheckPTSTIntraMW As Object
+    Friend WithEvents cp_CheckPTSTIntraMW As New GUI.cmpCheckbox
 
-    Friend Shared cp_CheckPTSTIntraNCDEX As Object
+    Friend WithEvents cp_CheckPTSTIntraNCDEX As New GUI.cmpCheckbox
 
-    Friend Shared cp_CheckPTSTIntraReserved1 As Object
+    Friend WithEvents cp_CheckPTSTIntraReserved1 As New GUI.cmpCheckbox
 
-    Friend Shared cp_CheckPTSTIntraReserved2 As Object
+    Friend WithEvents cp_CheckPTSTIntraReserved2 As New GUI.cmpCheckbox
 
-    Friend Shared cp_CheckPTSTIntraUCX As Object
+    Friend WithEvents cp_CheckPTSTIntraUCX As New GUI.cmpCheckbox
 
-    Friend Shared cp_CheckPTSTQryAutoSQ As Object
+    Friend WithEvents cp_CheckPTSTQryAutoSQ As New GUI.cmpCheckbox
 
-    Friend Shared cp_CheckPTSTQryBonds As Object
+    Friend WithEvents cp_CheckPTSTQryBonds As New GUI.cmpCheckbox
 
-    Friend Shared cp_CheckPTSTQryCDS As Object
+    Friend WithEvents cp_CheckPTSTQryCDS As New GUI.cmpCheckbox
 
-    Friend Shared cp_CheckPTSTQryComm As Object
+    Friend WithEvents cp_CheckPTSTQryComm As New GUI.cmpCheckbox
 
-    Friend Shared cp_CheckPTSTQryCT As Object
+    Friend WithEvents cp_CheckPTSTQryCT As New GUI.cmpCheckbox
 
-    Friend Shared cp_CheckPTSTQryCT_AUD As Object
+    Friend WithEvents cp_CheckPTSTQryCT_AUD As New GUI.cmpCheckbox
 
-    Friend Shared cp_CheckPTSTQryCT_CAD As Object
+    Friend WithEvents cp_CheckPTSTQryCT_CAD As New GUI.cmpCheckbox
 
-    Friend Shared cp_CheckPTSTQryCTusd As Object
+    Friend WithEvents cp_CheckPTSTQryCTusd As New GUI.cmpCheckbox
 
-    Friend Shared cp_CheckPTSTQryDer As Object
+    Friend WithEvents cp_CheckPTSTQryDer As New GUI.cmpCheckbox
 
-    Friend Shared cp_CheckPTSTQryEq As Object
+    Friend WithEvents cp_CheckPTSTQryEq As New GUI.cmpCheckbox
 
-    Friend Shared cp_CheckPTSTQryFO As Object
+    Friend WithEvents cp_CheckPTSTQryFO As New GUI.cmpCheckbox
 
-    Friend Shared cp_CheckPTSTQryInvC As Object
+    Friend WithEvents cp_CheckPTSTQryInvC As New GUI.cmpCheckbox
 
-    Friend Shared cp_CheckPTSTQryIPO As Object
+    Friend WithEvents cp_CheckPTSTQryIPO As New GUI.cmpCheckbox
 
-    Friend Shared cp_CheckPTSTQryMCX As Object
+    Friend WithEvents cp_CheckPTSTQryMCX As New GUI.cmpCheckbox
 
-    Friend Shared cp_CheckPTSTQryMF As Object
+    Friend WithEvents cp_CheckPTSTQryMF As New GUI.cmpCheckbox
 
-    Friend Shared cp_CheckPTSTQryMW As Object
+    Friend WithEvents cp_CheckPTSTQryMW As New GUI.cmpCheckbox
 
-    Friend Shared cp_CheckPTSTQryNCDEX As Object
+    Friend WithEvents cp_CheckPTSTQryNCDEX As New GUI.cmpCheckbox
 
-    Friend Shared cp_CheckPTSTQryReserved1 As Object
+    Friend WithEvents cp_CheckPTSTQryReserved1 As New GUI.cmpCheckbox
 
-    Friend Shared cp_CheckPTSTQryReserved2 As Object
+    Friend WithEvents cp_CheckPTSTQryReserved2 As New GUI.cmpCheckbox
 
-    Friend Shared cp_CheckPTSTQryUCX As Object
+    Friend WithEvents cp_CheckPTSTQryUCX As New GUI.cmpCheckbox
 
-    Friend Shared cp_ChkBackOfficeChangeIdPan As Object
+    Friend WithEvents cp_ChkBackOfficeChangeIdPan As New GUI.cmpCheckbox
 
-    Friend Shared cp_chkMTFIntraAutoSqOff As Object
+    Friend WithEvents cp_chkMTFIntraAutoSqOff As New GUI.cmpCheckbox
 
-    Friend Shared cp_chkMTFIntraBonds As Object
+    Friend WithEvents cp_chkMTFIntraBonds As New GUI.cmpCheckbox
 
-    Friend Shared cp_chkMTFIntraCDS As Object
+    Friend WithEvents cp_chkMTFIntraCDS As New GUI.cmpCheckbox
 
-    Friend Shared cp_chkMTFIntraComm As Object
+    Friend WithEvents cp_chkMTFIntraComm As New GUI.cmpCheckbox
 
-    Friend Shared cp_chkMTFIntraCT As Object
+    Friend WithEvents cp_chkMTFIntraCT As New GUI.cmpCheckbox
 
-    Friend Shared cp_chkMTFIntraCT_AUD As Object
+    Friend WithEvents cp_chkMTFIntraCT_AUD As New GUI.cmpCheckbox
 
-    Friend Shared cp_chkMTFIntraCT_CAD As Object
+    Friend WithEvents cp_chkMTFIntraCT_CAD As New GUI.cmpCheckbox
 
-    Friend Shared cp_ChkMTFIntraCT_USD As Object
+    Friend WithEvents cp_ChkMTFIntraCT_USD As New GUI.cmpCheckbox
 
-    Friend Shared cp_chkMTFIntraDer As Object
+    Friend WithEvents cp_chkMTFIntraDer As New GUI.cmpCheckbox
 
-    Friend Shared cp_chkMTFIntraEQ As Object
+    Friend WithEvents cp_chkMTFIntraEQ As New GUI.cmpCheckbox
 
-    Friend Shared cp_chkMTFIntraFO As Object
+    Friend WithEvents cp_chkMTFIntraFO As New GUI.cmpCheckbox
 
-    Friend Shared cp_chkMTFIntraIC As Object
+    Friend WithEvents cp_chkMTFIntraIC As New GUI.cmpCheckbox
 
-    Friend Shared cp_chkMTFIntraIPO As Object
+    Friend WithEvents cp_chkMTFIntraIPO As New GUI.cmpCheckbox
 
-    Friend Shared cp_chkMTFIntraMCX As Object
+    Friend WithEvents cp_chkMTFIntraMCX As New GUI.cmpCheckbox
 
-    Friend Shared cp_chkMTFIntraMF As Object
+    Friend WithEvents cp_chkMTFIntraMF As New GUI.cmpCheckbox
 
-    Friend Shared cp_chkMTFIntraMW As Object
+    Friend WithEvents cp_chkMTFIntraMW As New GUI.cmpCheckbox
 
-    Friend Shared cp_chkMTFIntraNCDEX As Object
+    Friend WithEvents cp_chkMTFIntraNCDEX As New GUI.cmpCheckbox
 
-    Friend Shared cp_chkMTFIntraReserved1 As Object
+    Friend WithEvents cp_chkMTFIntraReserved1 As New GUI.cmpCheckbox
 
-    Friend Shared cp_chkMTFIntraReserved2 As Object
+    Friend WithEvents cp_chkMTFIntraReserved2 As New GUI.cmpCheckbox
 
-    Friend Shared cp_chkMTFIntraUCX As Object
+    Friend WithEvents cp_chkMTFIntraUCX As New GUI.cmpCheckbox
 
-    Friend Shared cp_chkMTFQryAutoSqOff As Object
+    Friend WithEvents cp_chkMTFQryAutoSqOff As New GUI.cmpCheckbox
 
-    Friend Shared cp_chkMTFQryBonds As Object
+    Friend WithEvents cp_chkMTFQryBonds As New GUI.cmpCheckbox
 
-    Friend Shared cp_chkMTFQryCDS As Object
+    Friend WithEvents cp_chkMTFQryCDS As New GUI.cmpCheckbox
 
-    Friend Shared cp_chkMTFQryComm As Object
+    Friend WithEvents cp_chkMTFQryComm As New GUI.cmpCheckbox
 
-    Friend Shared cp_chkMTFQryCT As Object
+    Friend WithEvents cp_chkMTFQryCT As New GUI.cmpCheckbox
 
-    Friend Shared cp_chkMTFQryCT_AUD As Object
+    Friend WithEvents cp_chkMTFQryCT_AUD As New GUI.cmpCheckbox
 
-    Friend Shared cp_chkMTFQryCT_CAD As Object
+    Friend WithEvents cp_chkMTFQryCT_CAD As New GUI.cmpCheckbox
 
-    Friend Shared cp_chkMTFQryCT_USD As Object
+    Friend WithEvents cp_chkMTFQryCT_USD As New GUI.cmpCheckbox
 
-    Friend Shared cp_chkMTFQryDer As Object
+    Friend WithEvents cp_chkMTFQryDer As New GUI.cmpCheckbox
 
-    Friend Shared cp_chkMTFQryEq As Object
+    Friend WithEvents cp_chkMTFQryEq As New GUI.cmpCheckbox
 
-    Friend Shared cp_chkMTFQryFO As Object
+    Friend WithEvents cp_chkMTFQryFO As New GUI.cmpCheckbox
 
-    Friend Shared cp_chkMTFQryIC As Object
+    Friend WithEvents cp_chkMTFQryIC As New GUI.cmpCheckbox
 
-    Friend Shared cp_chkMTFQryIPO As Object
+    Friend WithEvents cp_chkMTFQryIPO As New GUI.cmpCheckbox
 
-    Friend Shared cp_chkMTFQryMCX As Object
+    Friend WithEvents cp_chkMTFQryMCX As New GUI.cmpCheckbox
 
-    Friend Shared cp_chkMTFQryMF As Object
+    Friend WithEvents cp_chkMTFQryMF As New GUI.cmpCheckbox
 
-    Friend Shared cp_chkMTFQryMW As Object
+    Friend WithEvents cp_chkMTFQryMW As New GUI.cmpCheckbox
 
-    Friend Shared cp_chkMTFQryNCDEX As Object
+    Friend WithEvents cp_chkMTFQryNCDEX As New GUI.cmpCheckbox
 
-    Friend Shared cp_chkMTFQryReserved1 As Object
+    Friend WithEvents cp_chkMTFQryReserved1 As New GUI.cmpCheckbox
 
-    Friend Shared cp_chkMTFQryReserved2 As Object
+    Friend WithEvents cp_chkMTFQryReserved2 As New GUI.cmpCheckbox
 
-    Friend Shared cp_chkMTFQryUCX As Object
+    Friend WithEvents cp_chkMTFQryUCX As New GUI.cmpCheckbox
 
-    Friend Shared cp_txtDepoPrefUSDeliveryForcast As Object
+    Friend WithEvents cp_txtDepoPrefUSDeliveryForcast As New GUI.cmpTextbox
 
-    Friend Shared cp_txtDepoPrefUSMarginForcast As Object
+    Friend WithEvents cp_txtDepoPrefUSMarginForcast As New GUI.cmpTextbox
 
     Friend Shared Sub DisableCtrls(ByVal ParamArray args() As Object)
     End Sub
@@ -219,25 +220,67 @@ Partial Public Class frmUser
 
     Friend Const G_EMPTY_STRING As String = "G_EMPTY_STRING"
 
-    Friend Shared G_IsLoginIDEnabled As Object
+    ''' <summary>Whether a trader's login id is made of the login id prefix and the back-office id: the program's logins are typed.</summary>
+    Friend Const G_IsLoginIDEnabled As Boolean = False
 
-    Friend Shared G_LoginIdPrefix As Object
+    ''' <summary>The login id prefix of the login's admin record.</summary>
+    Friend Shared ReadOnly Property G_LoginIdPrefix As String
+        Get
+            Return 큕.Globals.gstrAdminPrefix
+        End Get
+    End Property
 
     Friend Shared g_objUser As Object
 
     Friend Shared g_objUserConfiguration As Object
 
-    Friend Shared Sub G_SetcpPanel(ByVal ParamArray args() As Object)
+    ''' <summary>The controls of a panel in the window's font at the size given.</summary>
+    Friend Sub G_SetcpPanel(ByVal pobjPanel As Control, ByVal pdecFontSize As Decimal)
+        For Each lobjControl As Control In pobjPanel.Controls
+            lobjControl.Font = New Font(Font.FontFamily, CSng(pdecFontSize))
+        Next
     End Sub
 
-    Friend Shared G_TraderBOId As Object
+    ''' <summary>The back-office id of the logged-in user.</summary>
+    Friend Shared ReadOnly Property G_TraderBOId As String
+        Get
+            Return If(gobjUtilityLoginDetails.UserBackOfficeId, String.Empty)
+        End Get
+    End Property
 
-    Friend Shared G_UserInfo As Object
+    ''' <summary>The logged-in user (the login details), whose type decides what the window shows.</summary>
+    Friend Shared ReadOnly Property G_UserInfo As Utilities.UtilitiesHelper.UtilityLoginDetails
+        Get
+            Return gobjUtilityLoginDetails
+        End Get
+    End Property
 
     Friend Shared Sub HideAdminOptions(ByVal ParamArray args() As Object)
     End Sub
 
-    Friend Shared Sub InitializeComponent(ByVal ParamArray args() As Object)
+    ''' <summary>
+    ''' The window's layout, which none of its files holds: the menu tree on the left and the user's
+    ''' panel with the login and back-office id boxes, the block and back-office check boxes and the
+    ''' client group that its load shows or hides (the screen's texts are not in the tree: each shows
+    ''' its name).
+    ''' </summary>
+    Private Sub InitializeComponent()
+        components = New System.ComponentModel.Container()
+        tvwMenubar.Dock = DockStyle.Left
+        pnlUser.Dock = DockStyle.Fill
+        txtFId.Name = "txtFId" : txtBoId.Name = "txtBoId" : txtNoOfLogins.Name = "txtNoOfLogins"
+        chkBo.Name = "chkBo" : chkBlock.Name = "chkBlock" : grpClient.Name = "grpClient"
+        Dim lobjBoxes As New FlowLayoutPanel With {.Dock = DockStyle.Fill, .FlowDirection = FlowDirection.TopDown}
+        For Each lobjControl As Control In New Control() {txtFId, txtBoId, txtNoOfLogins, chkBo, chkBlock, grpClient}
+            If TypeOf lobjControl Is CheckBox OrElse TypeOf lobjControl Is GroupBox Then lobjControl.Text = lobjControl.Name
+            lobjBoxes.Controls.Add(lobjControl)
+        Next
+        pnlUser.Controls.Add(lobjBoxes)
+        Controls.Add(pnlUser)
+        Controls.Add(tvwMenubar)
+        Name = "frmUser"
+        MyText = Name
+        ClientSize = New Size(640, 420)
     End Sub
 
     Friend Shared Sub InitializeDefaults(ByVal ParamArray args() As Object)

@@ -117,8 +117,8 @@ Public Class useradminTests
         Assert.Contains(lstrIdentifier & vbTab & "T9" & vbTab & "B7", lobjListed.Single())
     End Sub
 
-    ' A role made on the server is found by its name; the user found by login id and added to it
-    ' and saved is what the server lists as the role's users.
+    ' A role made on the server is found by its name and has no users of the login id typed; the
+    ' user found by login id and added to it and saved is what the server lists as its users then.
     <Fact>
     Public Sub AUserAddedToARoleIsListedAsItsUser()
         Dim lobjUser As New ProgramRun.User()
@@ -134,6 +134,8 @@ Public Class useradminTests
                                                                    lfrmWindow.txtFindRoles.Text = "deal"
                                                                    lfrmWindow.btnFindRoles.PerformClick()
                                                                    lfrmWindow.lvwSelectedRoles.Items(0).Selected = True
+                                                                   lfrmWindow.txtSearchUserForSelectedRole.Text = "demo"
+                                                                   lfrmWindow.radLoginID.Checked = True
                                                                    Press(lfrmWindow.btnFindUserForRole)
                                                                    Return True
                                                                End Function)
@@ -149,12 +151,16 @@ Public Class useradminTests
                                                         End Function)
         lobjUser.WaitForMessage(2)
         lobjUser.Add("the role's users asked for again", Function(m)
-                                                             lfrmWindow.lvwSelectedRoles.Items(0).Selected = True
-                                                             lfrmWindow.btnFindUserForRole.PerformClick()
-                                                             lobjUsers = lfrmWindow.lvwAssociatedUsers.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToList()
+                                                             Press(lfrmWindow.btnFindUserForRole)
                                                              Return True
                                                          End Function)
+        lobjUser.Add("the role's users listed", Function(m)
+                                                    If lfrmWindow.lvwAssociatedUsers.Items.Count = 0 AndAlso lobjUser.Messages.Count = 2 Then Return False
+                                                    lobjUsers = lfrmWindow.lvwAssociatedUsers.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToList()
+                                                    Return True
+                                                End Function)
         Dim lobjMessages As List(Of String) = lobjUser.Run()
+        Assert.Equal(2, lobjMessages.Count)
         Assert.Contains("Dealers", lobjMessages(0))
         Assert.Equal({"DEMO"}, lobjUsers)
     End Sub

@@ -807,9 +807,11 @@ Partial Public Class frmMDI
     End Sub
     ''' <summary>
     ''' Downloads the script master from the FTP server that the connection settings name, then
-    ''' reads the scripts, on a thread of its own; without an FTP server it only reads them.
+    ''' reads the scripts, on a thread of its own; without an FTP server it only reads them. While it
+    ''' runs, no masters are opened on the files it replaces (gblnMastersDownloadInprocess).
     ''' </summary>
     Friend Sub startDownloadScriptMaster()
+        gblnMastersDownloadInprocess = True
         Dim objThread As New Threading.Thread(
             Sub()
                 Try
@@ -820,7 +822,10 @@ Partial Public Class frmMDI
                 Catch ex As Exception
                     Logger.WriteLog("startDownloadScriptMaster : " & ex.Message)
                 End Try
-                Me.BeginInvoke(New MethodInvoker(AddressOf ConnectToSQLLiteMasters))
+                Me.BeginInvoke(New MethodInvoker(Sub()
+                                                    gblnMastersDownloadInprocess = False
+                                                    ConnectToSQLLiteMasters()
+                                                End Sub))
             End Sub)
         objThread.IsBackground = True
         objThread.Start()

@@ -14,33 +14,32 @@ Public NotInheritable Class ProgramRun
     ''' The stand-in trading server (stubs/TradingServer) on a free port with the user DEMO, and the
     ''' program's start files (its connection settings and ports, pointed at that port, and its
     ''' databases) in the start-up folder where the program reads them. What is put there is removed
-    ''' afterwards, with the user's folder that the login makes.
+    ''' afterwards, with the user's folder that the login makes. With pblnMasters the logins tick
+    ''' "Download script master", and the settings name the stand-in of the broker's FTP server
+    ''' (stubs/MastersFtp) serving the masters archive on a free port (without pblnMastersAnswer, a
+    ''' free port where nothing answers).
     ''' </summary>
     Public NotInheritable Class StandInSetup
         Implements IDisposable
 
-        Private ReadOnly mobjServer As Process
+        Private ReadOnly mobjServer, mobjMasters As Process
         Private ReadOnly mobjAdded As New List(Of String)
         ''' <summary>The stand-in server's port.</summary>
         Public ReadOnly Port As Integer
 
-        Public Sub New()
-            Dim lobjListener As New TcpListener(IPAddress.Loopback, 0)
-            lobjListener.Start()
-            Dim lintPort As Integer = CType(lobjListener.LocalEndpoint, IPEndPoint).Port
+        Public Sub New(Optional ByVal pblnMasters As Boolean = False, Optional ByVal pblnMastersAnswer As Boolean = True)
+            Dim lintPort As Integer = FreePort()
             Port = lintPort
-            lobjListener.Stop()
             Dim lstrHere As String = Path.GetDirectoryName(GetType(ProgramRun).Assembly.Location)
-            mobjServer = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(lstrHere, "TradingServer.exe") & """ " & lintPort & " DEMO:demo123") With {.UseShellExecute = False})
-            For lintTry As Integer = 1 To 100
-                Try
-                    Using lobjClient As New TcpClient("127.0.0.1", lintPort)
-                    End Using
-                    Exit For
-                Catch ex As SocketException
-                    Threading.Thread.Sleep(100)
-                End Try
-            Next
+            mobjServer = Start("mono", """" & Path.Combine(lstrHere, "TradingServer.exe") & """ " & lintPort & " DEMO:demo123", lintPort)
+            Dim lintFtpPort As Integer = FreePort()
+            If pblnMasters AndAlso pblnMastersAnswer Then
+                mobjAdded.Add(Path.Combine(lstrHere, "MastersFtp" & lintFtpPort))
+                mobjMasters = Start("/usr/bin/python3", """" & Path.Combine(lstrHere, "MastersFtp.py") & """ " & lintFtpPort & " masters:masters """ & mobjAdded.Last() & """", lintFtpPort)
+            End If
+            DownloadMasters = pblnMasters
+            ' The program writes the archive it downloads into its working folder.
+            If Not File.Exists("Masters.zip") Then mobjAdded.Add(Path.GetFullPath("Masters.zip"))
             For Each lstrFile As String In {"settings.txt", "ports.txt", "DATABASE_MASTERS.db", "DATABASE_SCREENS.db", "DATABASE_USER_SCREEN_FIELDS.db", "DATABASE_USER_ALERTS.db", Path.Combine("1", "KeyMapping.db"), Path.Combine("2", "KeyMapping.db")}
                 Dim lstrTarget As String = Path.Combine(Application.StartupPath, lstrFile)
                 If File.Exists(lstrTarget) AndAlso Path.GetFullPath(lstrTarget) = Path.GetFullPath(Path.Combine(lstrHere, lstrFile)) Then Continue For
@@ -48,7 +47,7 @@ Public NotInheritable Class ProgramRun
                 Directory.CreateDirectory(Path.GetDirectoryName(lstrTarget))
                 If Not File.Exists(lstrTarget) Then mobjAdded.Add(lstrTarget)
                 If lstrFile.EndsWith(".txt") Then
-                    File.WriteAllText(lstrTarget, File.ReadAllText(Path.Combine(lstrHere, lstrFile)).Replace(":18080", ":" & lintPort))
+                    File.WriteAllText(lstrTarget, File.ReadAllText(Path.Combine(lstrHere, lstrFile)).Replace(":18080", ":" & lintPort).Replace(":18021", ":" & lintFtpPort))
                 Else
                     File.Copy(Path.Combine(lstrHere, lstrFile), lstrTarget, True)
                 End If
@@ -61,9 +60,34 @@ Public NotInheritable Class ProgramRun
             mobjAdded.Add(Path.Combine(Application.StartupPath, "1001"))
         End Sub
 
+        ''' <summary>A port of 127.0.0.1 that nothing listens on.</summary>
+        Private Shared Function FreePort() As Integer
+            Dim lobjListener As New TcpListener(IPAddress.Loopback, 0)
+            lobjListener.Start()
+            FreePort = CType(lobjListener.LocalEndpoint, IPEndPoint).Port
+            lobjListener.Stop()
+        End Function
+
+        ''' <summary>Starts a stand-in server and waits until it listens on its port.</summary>
+        Private Shared Function Start(ByVal pstrProgram As String, ByVal pstrArguments As String, ByVal pintPort As Integer) As Process
+            Start = Process.Start(New ProcessStartInfo(pstrProgram, pstrArguments) With {.UseShellExecute = False})
+            For lintTry As Integer = 1 To 100
+                Try
+                    Using lobjClient As New TcpClient("127.0.0.1", pintPort)
+                    End Using
+                    Exit For
+                Catch ex As SocketException
+                    Threading.Thread.Sleep(100)
+                End Try
+            Next
+        End Function
+
         Public Sub Dispose() Implements IDisposable.Dispose
-            mobjServer.Kill()
-            mobjServer.WaitForExit()
+            DownloadMasters = False
+            For Each lobjServer As Process In {mobjServer, mobjMasters}.Where(Function(p) p IsNot Nothing)
+                lobjServer.Kill()
+                lobjServer.WaitForExit()
+            Next
             For Each lstrPath As String In mobjAdded
                 If Directory.Exists(lstrPath) Then Directory.Delete(lstrPath, True)
                 If File.Exists(lstrPath) Then File.Delete(lstrPath)
@@ -76,6 +100,9 @@ Public NotInheritable Class ProgramRun
     ''' was first asked about what is waited for, then True, and keeps what was waited for in Failure
     ''' for the test's failure (Check). A wait for something else starts its own minute.
     ''' </summary>
+    ''' <summary>Whether the logins tick "Download script master": a StandInSetup with the masters is in use.</summary>
+    Public Shared DownloadMasters As Boolean
+
     Public NotInheritable Class Wait
         Private mobjClock As Stopwatch
         Private mstrFor As String
@@ -125,7 +152,7 @@ Public NotInheritable Class ProgramRun
                 End If
                 Dim lobjLogin As frmLogin = lobjForms.OfType(Of frmLogin)().FirstOrDefault(Function(f) f.Visible)
                 Dim lobjOther As Form = lobjForms.FirstOrDefault(Function(f) f.Visible AndAlso f.Modal AndAlso Not TypeOf f Is frmLogin)
-                Dim lblnLoggedIn As Boolean = lobjLogin Is Nothing AndAlso lblnPressed AndAlso lblnShown AndAlso Not pblnRefused
+                Dim lblnLoggedIn As Boolean = lobjLogin Is Nothing AndAlso lblnPressed AndAlso lblnShown AndAlso Not pblnRefused AndAlso Not gblnMastersDownloadInprocess
                 If lobjClock.Elapsed.TotalMinutes > 3 Then
                     lstrStopped = If(Not lblnShown OrElse lobjLogin IsNot Nothing, "the login", If(pobjJob IsNot Nothing, "the job to end", "the main window to close"))
                     Application.Exit()
@@ -139,6 +166,7 @@ Public NotInheritable Class ProgramRun
                     lobjLogin.txtLoginId.Text = pstrLoginId
                     lobjLogin.txtPassword.Text = pstrPassword
                     lobjLogin.txtTransactionPassword.Text = "tx123"
+                    lobjLogin.chkDownloadScripMaster.Checked = DownloadMasters
                     lobjLogin.BeginInvoke(New System.Action(AddressOf lobjLogin.btnLogin.PerformClick))
                 ElseIf lobjLogin IsNot Nothing AndAlso pblnRefused AndAlso lobjTexts.Count > 0 Then
                     lobjLogin.btnExit1.PerformClick()
@@ -234,22 +262,6 @@ Public NotInheritable Class ProgramRun
         Return lobjWatch
     End Function
 
-    ''' <summary>A futures contract in the masters beside the program (ACME, token 35001, NSE derivatives).</summary>
-    Public Shared Sub AddContractToMasters()
-        Dim lobjConnection As Finisar.SQLite.SQLiteConnection = Nothing
-        Utilities.LocalDbUtility.OpenDatabase(lobjConnection, Constants.General.DATABASE_MASTERS)
-        Using lobjCommand As Finisar.SQLite.SQLiteCommand = lobjConnection.CreateCommand()
-            lobjCommand.CommandText = "CREATE TABLE IF NOT EXISTS Contracts (NCNID INTEGER, NCNTOKEN INTEGER, NCNINSTRUMENTNAME TEXT, NCNSYMBOL TEXT, NCNEXPIRYDATE INTEGER, NCNSTRIKEPRICE INTEGER, NCNOPTIONTYPE TEXT, DisplayExpiryDate TEXT, NCNBoardLotQuantity INTEGER, NCNTickSize INTEGER, NCNName TEXT, NCNSequenceId INTEGER);" &
-                "DELETE FROM Contracts WHERE NCNTOKEN = 35001;" &
-                "INSERT INTO Contracts VALUES (35001, 35001, 'FUTSTK', 'ACME', 1451606400, -1, 'XX', '26Jan2027', 50, 5, 'ACME', 1)"
-            lobjCommand.ExecuteNonQuery()
-        End Using
-        lobjConnection.Close()
-        ' The program opens the masters afresh and finds the contract.
-        If Utilities.UtilitiesHelper.UtilityScript.MastersConnection IsNot Nothing Then Utilities.UtilitiesHelper.UtilityScript.MastersConnection.Close()
-        Utilities.UtilitiesHelper.UtilityScript.MastersConnection = Nothing
-    End Sub
-
     ''' <summary>
     ''' Plays the user one step a tick (a step returns False to be called again, for at most a
     ''' minute); a message box that opens meanwhile is read and closed with its first button first.
@@ -260,6 +272,12 @@ Public NotInheritable Class ProgramRun
         Private mstrFailure As String
         Private mintStep As Integer
         Private ReadOnly mobjClock As Diagnostics.Stopwatch = Diagnostics.Stopwatch.StartNew()
+        Private ReadOnly mblnMasters As Boolean
+
+        ''' <summary>With pblnMasters, the login downloads the masters from the FTP stand-in (StandInSetup).</summary>
+        Public Sub New(Optional ByVal pblnMasters As Boolean = False)
+            mblnMasters = pblnMasters
+        End Sub
 
         Public Sub Add(ByVal pstrWhat As String, ByVal pobjStep As Func(Of frmMDI, Boolean))
             mobjSteps.Add(New KeyValuePair(Of String, Func(Of frmMDI, Boolean))(pstrWhat, pobjStep))
@@ -294,7 +312,7 @@ Public NotInheritable Class ProgramRun
         End Function
 
         Public Function Run() As List(Of String)
-            Using New ProgramRun.StandInSetup()
+            Using New ProgramRun.StandInSetup(mblnMasters)
                 ProgramRun.LogIn("DEMO", "demo123", False, AddressOf Tick)
             End Using
             Xunit.Assert.True(mstrFailure Is Nothing, mstrFailure & " (messages: " & String.Join(" / ", Messages) & ")")

@@ -51,20 +51,6 @@ Public Class basketTests
                End Function
     End Function
 
-    ''' <summary>The masters beside the program with the table made by the commands given.</summary>
-    Private Shared Sub AddToMasters(ByVal pstrCommands As String)
-        Dim lobjConnection As Finisar.SQLite.SQLiteConnection = Nothing
-        Utilities.LocalDbUtility.OpenDatabase(lobjConnection, Constants.General.DATABASE_MASTERS)
-        Using lobjCommand As Finisar.SQLite.SQLiteCommand = lobjConnection.CreateCommand()
-            lobjCommand.CommandText = pstrCommands
-            lobjCommand.ExecuteNonQuery()
-        End Using
-        lobjConnection.Close()
-        ' The program opens the masters afresh and finds the scrips.
-        If Utilities.UtilitiesHelper.UtilityScript.MastersConnection IsNot Nothing Then Utilities.UtilitiesHelper.UtilityScript.MastersConnection.Close()
-        Utilities.UtilitiesHelper.UtilityScript.MastersConnection = Nothing
-    End Sub
-
     ''' <summary>Each ZALVITRO equity scrip (scrip code, price) traded on the server at its price: a sell and a buy of one share.</summary>
     Private Shared Function Traded(ByVal ParamArray parrScrips() As String) As Func(Of frmMDI, Boolean)
         Return Function(main)
@@ -95,12 +81,10 @@ Public Class basketTests
         Dim lobjWait As New ProgramRun.Wait()
         Dim lobjListed As New List(Of String), lobjQuantities As New List(Of String)
         Dim lobjTexts As New List(Of String), lobjOrders As New List(Of String)
-        Using New ProgramRun.StandInSetup()
-            ' The ZALVITRO equity scrips ACME (scrip code 500) and BETA (501).
-            AddToMasters("DROP TABLE IF EXISTS Securities; CREATE TABLE Securities (Id INTEGER, Symbol TEXT, Series TEXT, CompanyName TEXT, scriptcode INTEGER, " & Constants.NSESecurityBean.f_Token & " INTEGER);" &
-                         "INSERT INTO Securities VALUES (500, 'ACME', 'EQ', 'ACME Ltd', 500, -1); INSERT INTO Securities VALUES (501, 'BETA', 'EQ', 'BETA Ltd', 501, -1)")
+        ' The masters' ZALVITRO equity scrips ACME (scrip code 500) and BETA (502).
+        Using New ProgramRun.StandInSetup(True)
             ProgramRun.LogIn("DEMO", "demo123", False, Steps(lobjWait, lobjTexts,
-                Traded("500 100", "501 50"),
+                Traded("500 100", "502 50"),
                 ProgramRun.Menu("mntCreateBasket_Click"),
                 InWindow(Of frmListBasket)(Function(f)
                                                f.btnNew.PerformClick()
@@ -147,10 +131,10 @@ Public Class basketTests
         Assert.Equal({"ACME 60", "BETA 40"}, lobjListed.OrderBy(Function(r) r))
         Assert.Equal({"ACME 60", "BETA 80"}, lobjQuantities.OrderBy(Function(r) r))
         Assert.Contains("ACME|500|BUY|60", lobjOrders)
-        Assert.Contains("BETA|501|BUY|80", lobjOrders)
+        Assert.Contains("BETA|502|BUY|80", lobjOrders)
     End Sub
 
-    ' An NCDEX option on a future (OPTFUT, token 40001) in the masters, and the user's request to
+    ' The masters' NCDEX option on a future (OPTFUT, token 40001), and the user's request to
     ' exercise 10 of it sent as the exercise window sends it; a market watch holding the contract,
     ' its row chosen: Exercise from the menu opens the exercise window for the contract and the
     ' action of an option (exercise), which asks the server and lists the request.
@@ -160,9 +144,7 @@ Public Class basketTests
         Dim lobjTexts As New List(Of String), lobjRows As New List(Of String)
         Dim lobjExercise As frmExerciseNCDEX = Nothing
         Dim lobjWatch As frmMultiLegMW_1 = Nothing
-        Using New ProgramRun.StandInSetup()
-            AddToMasters("DROP TABLE IF EXISTS NCDEXContracts; CREATE TABLE NCDEXContracts (NCDID INTEGER, NCDTOKEN INTEGER, NCDINSTRUMENTNAME TEXT, NCDSYMBOL TEXT, NCDEXPIRYDATE INTEGER, NCDSTRIKEPRICE INTEGER, NCDOPTIONTYPE TEXT, NCDDisplayExpiryDate TEXT, NCDBoardLotQuantity INTEGER, NCDTickSize INTEGER, NCDName TEXT, NCDSequenceId INTEGER, NCDPriceNumerator INTEGER, NCDPriceDenominator INTEGER);" &
-                         "INSERT INTO NCDEXContracts VALUES (40001, 40001, 'OPTFUT', 'GUARSEED', 1451606400, 500000, 'CE', '20Apr2027', 10, 1, 'GUARSEED', 1, 1, 1)")
+        Using New ProgramRun.StandInSetup(True)
             ProgramRun.LogIn("DEMO", "demo123", False, Steps(lobjWait, lobjTexts,
                 Function(main)
                     ProgramRun.Post(Constants.OrderConstants.URL_ADD_EXERCISE, Constants.ExerciseBean.f_Token, "40001", Constants.ExerciseBean.f_Symbol, "GUARSEED",

@@ -12,11 +12,10 @@ Public Class chartTests
     ' and, last, its token.
     <Fact>
     Public Sub TheChartOpensOnTheScripChosenInTheWatch()
-        Dim lobjUser As New ProgramRun.User()
+        Dim lobjUser As New ProgramRun.User(True)
         Dim lobjWatch As frmMultiLegMW_1 = Nothing
         Dim lstrChartKey As String = Nothing, lstrAddress As String = Nothing, lstrServer As String = Nothing
         lobjUser.Add("the watch", Function(m)
-                                      ProgramRun.AddContractToMasters()
                                       lobjWatch = ProgramRun.OpenWatch(m, "2", "35001", "ACME")
                                       Return True
                                   End Function)

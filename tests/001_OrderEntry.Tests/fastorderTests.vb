@@ -8,24 +8,6 @@ Imports Xunit
 ''' </summary>
 Public Class fastorderTests
 
-    ''' <summary>NSE equity securities (token and symbol) in the masters beside the program.</summary>
-    Private Shared Sub AddMasters()
-        Dim lobjConnection As Finisar.SQLite.SQLiteConnection = Nothing
-        Utilities.LocalDbUtility.OpenDatabase(lobjConnection, Constants.General.DATABASE_MASTERS)
-        Using lobjCommand As Finisar.SQLite.SQLiteCommand = lobjConnection.CreateCommand()
-            lobjCommand.CommandText = "DROP TABLE IF EXISTS Securities; CREATE TABLE Securities (Id INTEGER, Symbol TEXT, Series TEXT, CompanyName TEXT, scriptcode INTEGER, " & Constants.NSESecurityBean.f_Token & " INTEGER, " &
-                Constants.NSESecurityBean.f_BoardLotQuantity & " INTEGER, " & Constants.NSESecurityBean.f_TickSize & " INTEGER);" &
-                "INSERT INTO Securities VALUES (500, 'ACME', 'EQ', 'ACME Ltd', -1, 500, 1, 5);" &
-                "CREATE TABLE IF NOT EXISTS Contracts (NCNID INTEGER, NCNTOKEN INTEGER, NCNINSTRUMENTNAME TEXT, NCNSYMBOL TEXT, NCNEXPIRYDATE INTEGER, NCNSTRIKEPRICE INTEGER, NCNOPTIONTYPE TEXT, DisplayExpiryDate TEXT, NCNBoardLotQuantity INTEGER, NCNTickSize INTEGER, NCNName TEXT, NCNSequenceId INTEGER);" &
-                "DELETE FROM Contracts WHERE NCNTOKEN = 35001;" &
-                "INSERT INTO Contracts VALUES (35001, 35001, 'FUTSTK', 'ACME', 1451606400, -1, 'XX', '26Jan2027', 50, 5, 'ACME', 1)"
-            lobjCommand.ExecuteNonQuery()
-        End Using
-        lobjConnection.Close()
-        If Utilities.UtilitiesHelper.UtilityScript.MastersConnection IsNot Nothing Then Utilities.UtilitiesHelper.UtilityScript.MastersConnection.Close()
-        Utilities.UtilitiesHelper.UtilityScript.MastersConnection = Nothing
-    End Sub
-
     Private Shared Function FastPanel() As frmFastOrderEntryPanel
         Return Application.OpenForms.OfType(Of frmFastOrderEntryPanel)().FirstOrDefault(Function(f) f.Visible)
     End Function
@@ -36,7 +18,6 @@ Public Class fastorderTests
     ''' </summary>
     Private Shared Sub FastBuyFromWatch(ByVal pobjUser As ProgramRun.User, ByVal pstrMarket As String, ByVal pstrToken As String, ByVal pobjBuy As Action(Of frmMDI))
         pobjUser.Add("the watch", Function(m)
-                                      AddMasters()
                                       modMDI.gblnShowFastOrderEntryPanel = True
                                       ProgramRun.OpenWatch(m, pstrMarket, pstrToken, "ACME")
                                       pobjBuy(m)
@@ -62,7 +43,7 @@ Public Class fastorderTests
     ' panel shows.
     <Fact>
     Public Sub AFastCashBuyOrderFromTheWatchGetsTheServersOrderNumber()
-        Dim lobjUser As New ProgramRun.User()
+        Dim lobjUser As New ProgramRun.User(True)
         FastBuyFromWatch(lobjUser, "1", "500", Sub(m) m.CMBuyOrder(Nothing))
         FastOrder(lobjUser, "10", "101.5", "DEMO")
         lobjUser.WaitForMessage(1)
@@ -74,7 +55,7 @@ Public Class fastorderTests
     ' by the panel and not sent; the server's first number goes to the order sent next.
     <Fact>
     Public Sub TheFastPanelRefusesAnOrderWithoutClientOrQuantity()
-        Dim lobjUser As New ProgramRun.User()
+        Dim lobjUser As New ProgramRun.User(True)
         FastBuyFromWatch(lobjUser, "1", "500", Sub(m) m.CMBuyOrder(Nothing))
         FastOrder(lobjUser, "10", "101.5", "")
         lobjUser.WaitForMessage(1)
@@ -92,7 +73,7 @@ Public Class fastorderTests
     ' with the contract's fields, the server's number.
     <Fact>
     Public Sub AFastFuturesBuyOrderFromTheWatchGetsTheServersOrderNumber()
-        Dim lobjUser As New ProgramRun.User()
+        Dim lobjUser As New ProgramRun.User(True)
         FastBuyFromWatch(lobjUser, "2", "35001", Sub(m) m.FNOBuyOrder(Nothing))
         FastOrder(lobjUser, "50", "1010", "DEMO")
         lobjUser.WaitForMessage(1)

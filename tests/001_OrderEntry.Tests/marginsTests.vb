@@ -89,33 +89,15 @@ Public Class marginsTests
         Assert.Contains("No account NOBODY", lobjUser.Messages(0))
     End Sub
 
-    ''' <summary>NSE equity securities (token and symbol, series EQ) in the masters beside the program.</summary>
-    Private Shared Sub AddSecuritiesToMasters(ParamArray ByVal parrScrips() As String)
-        Dim lobjConnection As Finisar.SQLite.SQLiteConnection = Nothing
-        Utilities.LocalDbUtility.OpenDatabase(lobjConnection, Constants.General.DATABASE_MASTERS)
-        Using lobjCommand As Finisar.SQLite.SQLiteCommand = lobjConnection.CreateCommand()
-            lobjCommand.CommandText = "DROP TABLE IF EXISTS Securities; CREATE TABLE Securities (Id INTEGER, Symbol TEXT, Series TEXT, CompanyName TEXT, scriptcode INTEGER, " & Constants.NSESecurityBean.f_Token & " INTEGER)"
-            lobjCommand.ExecuteNonQuery()
-            For Each lstrScrip As String In parrScrips
-                lobjCommand.CommandText = "INSERT INTO Securities VALUES (" & lstrScrip.Split(" "c)(0) & ", '" & lstrScrip.Split(" "c)(1) & "', 'EQ', '" & lstrScrip.Split(" "c)(1) & " Ltd', -1, " & lstrScrip.Split(" "c)(0) & ")"
-                lobjCommand.ExecuteNonQuery()
-            Next
-        End Using
-        lobjConnection.Close()
-        If Utilities.UtilitiesHelper.UtilityScript.MastersConnection IsNot Nothing Then Utilities.UtilitiesHelper.UtilityScript.MastersConnection.Close()
-        Utilities.UtilitiesHelper.UtilityScript.MastersConnection = Nothing
-    End Sub
-
     ''' <summary>
     ''' The ribbon's auto order slicing (its handler), then in the slicing window an NSE equity buy
     ''' of the scrip typed, sliced by the number of messages at the price typed.
     ''' </summary>
     Private Shared Sub Slice(ByVal pobjUser As ProgramRun.User, ByVal pstrSymbol As String, ByVal pstrQuantity As String, ByVal pstrPrice As String, ByVal pstrMessages As String)
-        pobjUser.Add("the masters", Function(m)
-                                        AddSecuritiesToMasters("500 ACME", "501 ACORN")
-                                        m.BeginInvoke(New System.Action(Sub() GetType(frmMDI).GetMethod("mntATSAutoOrderSlicing_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(m, Nothing)))
-                                        Return True
-                                    End Function)
+        pobjUser.Add("the ribbon's slicing", Function(m)
+                                                 m.BeginInvoke(New System.Action(Sub() GetType(frmMDI).GetMethod("mntATSAutoOrderSlicing_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(m, Nothing)))
+                                                 Return True
+                                             End Function)
         pobjUser.Add("the slicing window", Function(m)
                                                Dim lobjWindow As frmOrderSlicing = Application.OpenForms.OfType(Of frmOrderSlicing)().FirstOrDefault(Function(f) f.Visible)
                                                If lobjWindow Is Nothing Then Return False
@@ -138,7 +120,7 @@ Public Class marginsTests
     ' of 10 at the price typed, which the order book (F3) lists.
     <Fact>
     Public Sub AnOrderSlicedIntoThreeShowsThreeOrdersInTheBook()
-        Dim lobjUser As New ProgramRun.User()
+        Dim lobjUser As New ProgramRun.User(True)
         Dim lobjRows As New List(Of Dictionary(Of String, String))
         Slice(lobjUser, "ACME", "30", "100", "3")
         lobjUser.Add("three slices sent", Function(m) lobjUser.Messages.Count >= 3)
@@ -164,7 +146,7 @@ Public Class marginsTests
     ' A scrip that the masters do not hold is refused by the window itself: nothing is sliced.
     <Fact>
     Public Sub AScripThatTheMastersDoNotHoldIsNotSliced()
-        Dim lobjUser As New ProgramRun.User()
+        Dim lobjUser As New ProgramRun.User(True)
         Slice(lobjUser, "NOSUCH", "30", "100", "3")
         lobjUser.Add("the refusal", Function(m) lobjUser.Messages.Count > 0)
         lobjUser.Run()

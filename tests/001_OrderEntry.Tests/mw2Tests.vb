@@ -54,13 +54,12 @@ Public Class mw2Tests
         Dim lintStep As Integer = 0
         Dim lobjClock As Diagnostics.Stopwatch = Diagnostics.Stopwatch.StartNew()
         modMDI.gfrmScripAdd = Nothing
-        Using New ProgramRun.StandInSetup()
+        Using New ProgramRun.StandInSetup(True)
             ProgramRun.LogIn("DEMO", "demo123", False,
                 Function(main, texts)
                     Dim lobjQuestion As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.Modal)
                     Select Case lintStep
                         Case 0
-                            ProgramRun.AddContractToMasters()
                             lobjWatch = OpenWatch(main, mwTests.MakeWatch("Futures", False))
                             lintStep = 1
                             GetType(frmMultiLegMW_1).GetMethod("frmMultileg_KeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(lobjWatch, {lobjWatch, New KeyEventArgs(Keys.F4)})

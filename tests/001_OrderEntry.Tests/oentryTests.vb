@@ -94,14 +94,6 @@ Public Class oentryTests
                End Function
     End Function
 
-    ''' <summary>A futures contract in the masters beside the program (token 35001, lot 50).</summary>
-    Private Shared Function AddContract() As Func(Of frmMDI, Boolean)
-        Return Function(m)
-                   ProgramRun.AddContractToMasters()
-                   Return True
-               End Function
-    End Function
-
     ''' <summary>
     ''' Opens the order window in edit mode on the order the server numbered, as the order book's
     ''' modify does (its exchange, market, side, scrip, quantity, price, numbers and client), types
@@ -127,8 +119,8 @@ Public Class oentryTests
     ''' Runs the program with the user; the order windows, which only hide when closed, go with the
     ''' run.
     ''' </summary>
-    Private Shared Function Run(ByVal pobjUser As User) As List(Of String)
-        Using New ProgramRun.StandInSetup()
+    Private Shared Function Run(ByVal pobjUser As User, Optional ByVal pblnMasters As Boolean = False) As List(Of String)
+        Using New ProgramRun.StandInSetup(pblnMasters)
             ProgramRun.LogIn("DEMO", "demo123", False, AddressOf pobjUser.Tick)
         End Using
         For Each lobjWindow As frmFloatingOrder In Application.OpenForms.OfType(Of frmFloatingOrder)().ToList()
@@ -192,8 +184,8 @@ Public Class oentryTests
     <Fact>
     Public Sub AFuturesBuyOrderIsAcceptedWithTheServersOrderNumber()
         Dim lobjUser As New User()
-        lobjUser.Steps.AddRange({AddContract(), ProgramRun.Menu("mntBuyFNO_Click"), FuturesOrder("ACME", "50", "1010"), lobjUser.Shown(1)})
-        Dim lobjMessages As List(Of String) = Run(lobjUser)
+        lobjUser.Steps.AddRange({ProgramRun.Menu("mntBuyFNO_Click"), FuturesOrder("ACME", "50", "1010"), lobjUser.Shown(1)})
+        Dim lobjMessages As List(Of String) = Run(lobjUser, True)
         Assert.Contains(": 1001", lobjMessages(0))
     End Sub
 

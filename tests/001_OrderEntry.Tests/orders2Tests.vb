@@ -21,13 +21,10 @@ Public Class orders2Tests
     End Sub
 
     ''' <summary>
-    ''' A watch with a spread contract (token above 50000000) chosen, and the ribbon's multi-leg order.
+    ''' A watch with the masters' spread contract (token above 50000000) chosen, and the ribbon's multi-leg order.
     ''' </summary>
     Private Shared Sub SpreadFromWatch(ByVal pobjUser As ProgramRun.User)
         pobjUser.Add("the watch and the ribbon's multi-leg order", Function(m)
-                                                                      Masters("CREATE TABLE IF NOT EXISTS Contracts (NCNID INTEGER, NCNTOKEN INTEGER, NCNINSTRUMENTNAME TEXT, NCNSYMBOL TEXT, NCNEXPIRYDATE INTEGER, NCNSTRIKEPRICE INTEGER, NCNOPTIONTYPE TEXT, DisplayExpiryDate TEXT, NCNBoardLotQuantity INTEGER, NCNTickSize INTEGER, NCNName TEXT, NCNSequenceId INTEGER);" &
-                                                                          "DELETE FROM Contracts WHERE NCNTOKEN = 50000001;" &
-                                                                          "INSERT INTO Contracts VALUES (50000001, 50000001, 'FUTSTK', 'ACME', 1451606400, -1, 'XX', '26Jan2027', 50, 5, 'ACME', 1)")
                                                                       ProgramRun.OpenWatch(m, "2", "50000001", "ACME")
                                                                       m.BeginInvoke(New System.Action(AddressOf m.OpenMultiLegOrder))
                                                                       Return True
@@ -56,7 +53,7 @@ Public Class orders2Tests
     ' window shows their order numbers.
     <Fact>
     Public Sub ATwoLegSpreadOrderGetsTheServersOrderNumbers()
-        Dim lobjUser As New ProgramRun.User()
+        Dim lobjUser As New ProgramRun.User(True)
         SpreadFromWatch(lobjUser)
         LegOrder(lobjUser, "1010", "1010")
         lobjUser.WaitForMessage(1)
@@ -68,7 +65,7 @@ Public Class orders2Tests
     ' order sent next takes the server's first numbers).
     <Fact>
     Public Sub TheSpreadsLegsOfDifferentPricesAreRefusedByTheWindow()
-        Dim lobjUser As New ProgramRun.User()
+        Dim lobjUser As New ProgramRun.User(True)
         SpreadFromWatch(lobjUser)
         LegOrder(lobjUser, "1010", "1015")
         lobjUser.WaitForMessage(1)
@@ -90,11 +87,8 @@ Public Class orders2Tests
     ' entries as orders, and the window shows the server's reply.
     <Fact>
     Public Sub AQuoteSendsItsBuyAndSellOrdersAndShowsTheServersReply()
-        Dim lobjUser As New ProgramRun.User()
+        Dim lobjUser As New ProgramRun.User(True)
         lobjUser.Add("the ribbon's manual quote entry", Function(m)
-                                                           Masters("DROP TABLE IF EXISTS Securities; CREATE TABLE Securities (Id INTEGER, Symbol TEXT, Series TEXT, CompanyName TEXT, scriptcode INTEGER, " & Constants.NSESecurityBean.f_Token & " INTEGER, " &
-                                                               Constants.NSESecurityBean.f_BoardLotQuantity & " INTEGER, " & Constants.NSESecurityBean.f_TickSize & " INTEGER);" &
-                                                               "INSERT INTO Securities VALUES (500, 'ACME', 'EQ', 'ACME Ltd', -1, 500, 1, 5)")
                                                            Ribbon(m, "ManualQuoteEntryToolStripMenuItem_Click")
                                                            Return True
                                                        End Function)

@@ -36,35 +36,16 @@ Public Class searchTests
         End Using
     End Sub
 
-    ''' <summary>NSE equity securities (token and symbol) in the masters beside the program.</summary>
-    Private Shared Sub AddSecuritiesToMasters(ParamArray ByVal parrScrips() As String)
-        Dim lobjConnection As Finisar.SQLite.SQLiteConnection = Nothing
-        Utilities.LocalDbUtility.OpenDatabase(lobjConnection, Constants.General.DATABASE_MASTERS)
-        Using lobjCommand As Finisar.SQLite.SQLiteCommand = lobjConnection.CreateCommand()
-            lobjCommand.CommandText = "DROP TABLE IF EXISTS Securities; CREATE TABLE Securities (Id INTEGER, Symbol TEXT, Series TEXT, CompanyName TEXT, scriptcode INTEGER, " & Constants.NSESecurityBean.f_Token & " INTEGER)"
-            lobjCommand.ExecuteNonQuery()
-            For Each lstrScrip As String In parrScrips
-                lobjCommand.CommandText = "INSERT INTO Securities VALUES (" & lstrScrip.Split(" "c)(0) & ", '" & lstrScrip.Split(" "c)(1) & "', 'EQ', '" & lstrScrip.Split(" "c)(1) & " Ltd', -1, " & lstrScrip.Split(" "c)(0) & ")"
-                lobjCommand.ExecuteNonQuery()
-            Next
-        End Using
-        lobjConnection.Close()
-        ' The program opens the masters afresh and finds the securities.
-        If Utilities.UtilitiesHelper.UtilityScript.MastersConnection IsNot Nothing Then Utilities.UtilitiesHelper.UtilityScript.MastersConnection.Close()
-        Utilities.UtilitiesHelper.UtilityScript.MastersConnection = Nothing
-    End Sub
-
     ' The masters hold ACME, ACORN and BETA, the server has seen ACME, ACORN, BETA and ACTIVE traded.
     ' The security search of the ribbon, for the symbol "ac" typed, lists the securities the server
     ' finds that the masters hold: ACME and ACORN.
     <Fact>
     Public Sub TheSecuritySearchListsTheMastersSecuritiesOfTheSymbolTyped()
-        Using lobjSetup As New ProgramRun.StandInSetup()
+        Using lobjSetup As New ProgramRun.StandInSetup(True)
             Trade(lobjSetup.Port, "500 ACME", "501 ACORN", "502 BETA", "503 ACTIVE")
             Dim lobjRows As New List(Of String)
             ProgramRun.LogIn("DEMO", "demo123", False,
                 Function(pobjMain, pobjTexts)
-                    AddSecuritiesToMasters("500 ACME", "501 ACORN", "502 BETA")
                     Menu(pobjMain, "SecurityAndContractsAnalysisToolStripMenuItem_Click")
                     Dim lobjSearch As Search.frmSecurity = Application.OpenForms.OfType(Of Search.frmSecurity)().First()
                     Control(Of Control)(lobjSearch, "cmbSymbols").Text = "ac"

@@ -1,0 +1,79 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports Xunit
+
+''' <summary>
+''' The masters of the login's "Download script master", fetched from the stand-in of the broker's
+''' FTP server (stubs/MastersFtp) through the program's start.
+''' </summary>
+Public Class mastersTests
+
+    ' The user's default watch is saved at a first login; at the next, the login's download brings
+    ' the archive's masters and opens the default watch, where F4's scrip bar adds the archive's
+    ' NSE equity ACME (token 500): the row checks it against the masters, the server adds it to the
+    ' watch and the window shows its row.
+    <Fact>
+    Public Sub TheDownloadedMastersHoldTheScripThatTheScripBarAddsToTheDefaultWatch()
+        Dim lobjWatch As frmMultiLegMW_1 = Nothing
+        Dim lobjWait As New ProgramRun.Wait()
+        Dim lobjTexts As New List(Of String)
+        Dim lintStep As Integer = 0
+        modMDI.gfrmScripAdd = Nothing
+        Using New ProgramRun.StandInSetup(True)
+            ProgramRun.LogIn("DEMO", "demo123", False,
+                Function(main, texts)
+                    Dim lintId As Integer = mwTests.MakeWatch("Equity", False)
+                    modMDI.GetDataFromServer(Constants.MarketwatchConstants.URL_SAVE_DEFAULT_MARKET_WATCH, {Constants.MarketwatchConstants.MARKETWATCHID, "", ""}, {lintId.ToString(), "", ""})
+                    Return True
+                End Function)
+            ProgramRun.LogIn("DEMO", "demo123", False,
+                Function(main, texts)
+                    lobjTexts = texts
+                    Select Case lintStep
+                        Case 0
+                            lobjWatch = Application.OpenForms.OfType(Of frmMultiLegMW_1)().FirstOrDefault()
+                            If lobjWatch Is Nothing Then Return lobjWait.Over("the default watch")
+                            GetType(frmMultiLegMW_1).GetMethod("frmMultileg_KeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(lobjWatch, {lobjWatch, New KeyEventArgs(Keys.F4)})
+                            Dim lobjRow As ScriptAddControl = modMDI.gfrmScripAdd.ctlScriptAdd.Controls.OfType(Of ScriptAddControl)().First()
+                            lobjRow.cboExchange.Text = Constants.General.EX_NSE
+                            lobjRow.cboMarket.Text = Constants.General.MKT_EQUITY
+                            lobjRow.ctlEQContractSelector.Symbol = "ACME"
+                            main.BeginInvoke(New MethodInvoker(Sub() GetType(frmScripAdd).GetMethod("ProcessCmdKey", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(modMDI.gfrmScripAdd, {New Message(), Keys.Enter})))
+                            lintStep = 1
+                        Case 1
+                            If lobjWatch.ctlMarketWatch.MaxRow = 0 OrElse lobjWatch.ctlMarketWatch.GetCellData(0, 0) = "" Then Return lobjWait.Over("the scrip's row in the watch")
+                            lintStep = 2
+                        Case 2
+                            Return mwTests.CloseWatch(main, lobjWatch) OrElse lobjWait.Over("the watch to close")
+                    End Select
+                    Return False
+                End Function)
+        End Using
+        lobjWait.Check()
+        Assert.True(lintStep = 2, "the windows said: " & String.Join(" # ", lobjTexts))
+        Assert.Equal(1, lobjWatch.ctlMarketWatch.MaxRow)
+        Assert.Equal("500", lobjWatch.ctlMarketWatch.GetCellData(0, 0))
+    End Sub
+
+    ' A download from an FTP server that doesn't answer leaves the masters beside the program as
+    ' they were, and the program reads them: the archive's scrips are not there.
+    <Fact>
+    Public Sub ADownloadFromAServerThatDoesntAnswerLeavesTheMastersAsTheyWere()
+        Dim lstrMasters As String = Path.Combine(Application.StartupPath, Constants.General.DATABASE_MASTERS & ".db")
+        Dim lobjBefore As Byte() = Nothing, lobjAfter As Byte() = Nothing
+        Dim lobjScrip As Object = "not looked up"
+        Using New ProgramRun.StandInSetup(True, False)
+            lobjBefore = File.ReadAllBytes(lstrMasters)
+            ProgramRun.LogIn("DEMO", "demo123", False,
+                Function(main, texts)
+                    lobjScrip = modMDI.gobjUtilityScript.GetScript(2, 35001, 2)
+                    lobjAfter = File.ReadAllBytes(lstrMasters)
+                    Return True
+                End Function)
+        End Using
+        Assert.Equal(lobjBefore, lobjAfter)
+        Assert.Null(lobjScrip)
+    End Sub
+
+End Class

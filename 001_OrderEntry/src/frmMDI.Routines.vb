@@ -824,6 +824,8 @@ Partial Public Class frmMDI
                 End Try
                 Me.BeginInvoke(New MethodInvoker(Sub()
                                                     gblnMastersDownloadInprocess = False
+                                                    ' A connection opened before the download may still read the masters it replaced: they are opened afresh.
+                                                    DisConnectSQLLiteMasters()
                                                     ConnectToSQLLiteMasters()
                                                 End Sub))
             End Sub)

@@ -39,7 +39,7 @@ Public NotInheritable Class ProgramRun
             End If
             DownloadMasters = pblnMasters
             ' The program writes the archive it downloads into its working folder.
-            If Not File.Exists("Masters.zip") Then mobjAdded.Add(Path.GetFullPath("Masters.zip"))
+            mobjAdded.Add(Path.GetFullPath("Masters.zip"))
             For Each lstrFile As String In {"settings.txt", "ports.txt", "DATABASE_MASTERS.db", "DATABASE_SCREENS.db", "DATABASE_USER_SCREEN_FIELDS.db", "DATABASE_USER_ALERTS.db", Path.Combine("1", "KeyMapping.db"), Path.Combine("2", "KeyMapping.db")}
                 Dim lstrTarget As String = Path.Combine(Application.StartupPath, lstrFile)
                 If File.Exists(lstrTarget) AndAlso Path.GetFullPath(lstrTarget) = Path.GetFullPath(Path.Combine(lstrHere, lstrFile)) Then Continue For
@@ -95,14 +95,14 @@ Public NotInheritable Class ProgramRun
         End Sub
     End Class
 
+    ''' <summary>Whether the logins tick "Download script master": a StandInSetup with the masters is in use.</summary>
+    Public Shared DownloadMasters As Boolean
+
     ''' <summary>
     ''' A test's wait for the state its job needs: Over is False until a minute has passed since it
     ''' was first asked about what is waited for, then True, and keeps what was waited for in Failure
     ''' for the test's failure (Check). A wait for something else starts its own minute.
     ''' </summary>
-    ''' <summary>Whether the logins tick "Download script master": a StandInSetup with the masters is in use.</summary>
-    Public Shared DownloadMasters As Boolean
-
     Public NotInheritable Class Wait
         Private mobjClock As Stopwatch
         Private mstrFor As String

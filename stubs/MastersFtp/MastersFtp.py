@@ -36,7 +36,7 @@ def expiry(day):
 JAN, FEB, APR = expiry("2027-01-28"), expiry("2027-02-25"), expiry("2027-04-20")
 
 # Each table: its columns, then its rows. Prices are in paise (a strike of 10000 is 100.00; a
-# currency strike or tick in ten-thousandths); an equity scrip holds -1 where it is not traded.
+# currency strike or tick in ten-thousandths); a future's strike is -1, its option type XX.
 TABLES = {
     "SysInfo": ("ClientVersion INTEGER", [(1,)]),
     # The equity of both exchanges: Id, symbol, series, company, ZALVITRO scrip code, NSE token.

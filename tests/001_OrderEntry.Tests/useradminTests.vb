@@ -188,23 +188,12 @@ Public Class useradminTests
         Assert.Contains(frmExchTrdMemLimtMod.strPrompClientCode, lobjMessages.Single())
     End Sub
 
-    ' A 6A/7A entry of a ZALVITRO equity scrip of the masters: the window sends the scrip's token,
+    ' A 6A/7A entry of a ZALVITRO equity scrip of the masters' archive: the window sends the scrip's token,
     ' quantity, value, custodian and client, and shows the server's reply.
     <Fact>
     Public Sub A6A7AEntryIsSentWithTheScripsToken()
-        Dim lobjUser As New ProgramRun.User()
-        lobjUser.Add("the scrip in the masters and the 6A/7A entry", Function(m)
-                                                                         Dim lobjConnection As Finisar.SQLite.SQLiteConnection = Nothing
-                                                                         Utilities.LocalDbUtility.OpenDatabase(lobjConnection, Constants.General.DATABASE_MASTERS)
-                                                                         Using lobjCommand As Finisar.SQLite.SQLiteCommand = lobjConnection.CreateCommand()
-                                                                             lobjCommand.CommandText = "DROP TABLE IF EXISTS Securities; CREATE TABLE Securities (Id INTEGER, Symbol TEXT, Series TEXT, CompanyName TEXT, scriptcode INTEGER, " &
-                                                                                 Constants.NSESecurityBean.f_Token & " INTEGER); INSERT INTO Securities VALUES (500, 'ACME', 'EQ', 'ACME Ltd', 500, -1)"
-                                                                             lobjCommand.ExecuteNonQuery()
-                                                                         End Using
-                                                                         lobjConnection.Close()
-                                                                         Utilities.UtilitiesHelper.UtilityScript.MastersConnection = Nothing
-                                                                         Return ProgramRun.Menu("mntAdd6A7A_Click")(m)
-                                                                     End Function)
+        Dim lobjUser As New ProgramRun.User(True)
+        lobjUser.Add("the 6A/7A entry", ProgramRun.Menu("mntAdd6A7A_Click"))
         lobjUser.Add("the entry", Function(m)
                                       Dim lfrmEntry As frm6A_7A = ProgramRun.Open(Of frm6A_7A)()
                                       If lfrmEntry Is Nothing Then Return False

@@ -70,6 +70,7 @@ namespace System.Windows.Controls
     public class MenuItem : ItemsControl { }
     public class ContextMenu : ItemsControl { }
     public class DataGrid : ItemsControl { }
+    public class TabControl : ItemsControl { }
     public class TextBox : Control { }
     public class DatePicker : Control { }
     public class Panel : FrameworkElement { }

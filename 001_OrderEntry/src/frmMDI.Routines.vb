@@ -229,12 +229,11 @@ Partial Public Class frmMDI
     ''' <summary>
     ''' Opens the chart window of the scrip key, one window a chart, as the chart holds one scrip
     ''' and IsFormAlreadyOpen finds a window by its type alone; a child of this window when the
-    ''' program runs in it, as the other chart window (mntZALVITROCharts_Click). The market watch
-    ''' joins token, exchange and market with DATA_DELIMITER, the chart's key with KEY_SEPERATOR_CHR.
+    ''' program runs in it, as the other chart window (mntZALVITROCharts_Click).
     ''' </summary>
     Private Sub OpenChart(ByVal pstrKey As String)
         Dim objfrmChart = New frmChart
-        objfrmChart.Key = pstrKey.Replace(Constants.General.DATA_DELIMITER, Constants.General.KEY_SEPERATOR_CHR)
+        objfrmChart.Key = pstrKey
         If Settings.RunningInMDI = True Then objfrmChart.MdiParent = Me
         objfrmChart.Show()
     End Sub

@@ -16,7 +16,12 @@ Partial Public Class frmMultiLegMW_1
     Implements IBaseForm
 
     Private mintMWColumnId, mintMWROWId As Integer
-    Private mobjMarketWatchHelper As MultiLegMW.MarketWatchHelper
+    ''' <summary>The watch's helper, the one its rows fill (mMarketWatchHelper).</summary>
+    Private ReadOnly Property mobjMarketWatchHelper As MultiLegMW.MarketWatchHelper
+        Get
+            Return mMarketWatchHelper
+        End Get
+    End Property
     Private mblnFormOpen, mblnFormIsInEdit As Boolean
     Private mobjMultiLegMarketWatchController As MarketWatchController
 
@@ -423,7 +428,7 @@ Partial Public Class frmMultiLegMW_1
             End If
         End If
     End Sub
-    Private Sub mPnlShowQuote_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mPnlShowQuote_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MarketWatchMenuMarketInfo.Click
         ' Nothing happens unless the remembered row still has row info.
         If (mobjCurrentlySelected.GetRowInfo(mintMWROWId) Is Nothing) = False Then
 
@@ -438,7 +443,7 @@ Partial Public Class frmMultiLegMW_1
             End If
         End If
     End Sub
-    Private Sub mPnlShowGraphs_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mPnlShowGraphs_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MarketWatchMenuPrice.Click
         Dim pobjScript As Utilities.SecurityBase
         If (mobjCurrentlySelected.GetRowInfo(mintMWROWId) Is Nothing) = False Then
 

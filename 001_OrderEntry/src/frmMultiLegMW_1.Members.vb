@@ -394,9 +394,10 @@ Partial Class frmMultiLegMW_1
         End Function
     End Class
 
-    ''' <summary>The grid's selection moved to a row: it becomes the current row.</summary>
+    ''' <summary>The grid's selection moved to a row: it becomes the current row, the one the chosen row's items read.</summary>
     Private Sub ctlMarketWatch_RowMoved(ByVal pintCurRow As Integer, ByVal pintWidth As Integer)
         ctlMarketWatch.CurRow = pintCurRow
+        mintMWROWId = pintCurRow : mintCurrentlySelectedLegRowId = pintCurRow
     End Sub
 
     Friend ReadOnly Property gobjScriptSearch As Utilities.UtilitiesHelper.UtilityScript
@@ -584,7 +585,12 @@ Partial Class frmMultiLegMW_1
         End Get
     End Property
 
-    Friend midMultiLegMW As Object
+    ''' <summary>The watch's grid (the designer's ctlMarketWatch), under the names the chosen row's items read it by.</summary>
+    Friend ReadOnly Property midMultiLegMW As Object
+        Get
+            Return ctlMarketWatch
+        End Get
+    End Property
 
     Friend mintCurrentMarket As Integer
 
@@ -607,7 +613,11 @@ Partial Class frmMultiLegMW_1
         End Get
     End Property
 
-    Friend mobjCurrentlySelected As Object
+    Friend ReadOnly Property mobjCurrentlySelected As Object
+        Get
+            Return ctlMarketWatch
+        End Get
+    End Property
 
     Friend Moguls As Object
 
@@ -688,7 +698,12 @@ Partial Class frmMultiLegMW_1
 
     Friend Const NK_USERID As String = "NK_USERID"
 
-    Friend objSourceMDI As Object
+    ''' <summary>The main window, which the watch's charts open in.</summary>
+    Friend ReadOnly Property objSourceMDI As frmMDI
+        Get
+            Return gfrmMDIMain
+        End Get
+    End Property
 
     Friend WithEvents ofdAddScripts As New OpenFileDialog
 
@@ -801,7 +816,9 @@ Partial Class frmMultiLegMW_1
     Friend Sub ShowQuoteDetails(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
     End Sub
 
-    Friend Sub ShowScripDetails(Optional ByVal p1 As Object = Nothing)
+    ''' <summary>The quote of the scrip of a key (token^exchange^market): the main window's market by price of it.</summary>
+    Friend Sub ShowScripDetails(ByVal pstrKey As String)
+        gfrmMDI.ShowMarketByPrice(GetExchangeIdFromSelectedLegKey(pstrKey), GetMarketIdFromSelectedLegKey(pstrKey), GetTokenFromSelectedLegKey(pstrKey))
     End Sub
 
     Friend Sub ShowScriptOnStrip(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)

@@ -1238,7 +1238,7 @@ namespace Constants
         public const String CALC_EMPTY_CELLS = "-";
         public const String BFO_EXCH = "OPT";
         public const String CDS_EXCH = "CUR";
-        public const String DATA_DELIMITER = "/";
+        public const String DATA_DELIMITER = "^";
         public const String FIELD_DELIMITER = "|";
         public const String ERROR_AT_ROW_CONSTRUCTION = " (while making a market watch row)";
         public const String LOG_ERROR_MW = "Market watch: ";

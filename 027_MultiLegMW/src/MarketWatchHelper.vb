@@ -695,8 +695,8 @@ Public Class MarketWatchHelper
                 lstrMessageKey = GetDictionaryValueByKey(keys.key_EMPTYSTRING)
 
                 ' A record with fields 4, 2 and 3 all zero takes its key from field 57, which
-                ' needs at least 58 fields. Otherwise the key is "field4/field2/field3", for
-                ' example fields 4=1, 2=2, 3=345 give "1/2/345".
+                ' needs at least 58 fields. Otherwise the key is "field4^field2^field3", for
+                ' example fields 4=1, 2=2, 3=345 give "1^2^345".
                 If (larrCurrentRecord(4) = 0 AndAlso larrCurrentRecord(2) = 0 AndAlso larrCurrentRecord(3) = 0) Then ''SM Msg Case
                     '' Each combination instrument is sent in 1 Leg Meaning to 1 row of MW
                     logger.WriteLog(GetDictionaryValueByKey(keys.key_SM_Message_Found_IN_MW))
@@ -889,7 +889,7 @@ Public Class MarketWatchHelper
                         old_dbl = CDbl(CDbl(lobjMWData.Value).ToString(GetDictionaryValueByKey(keys.KEY_DECIMAL_FORMAT)))
                     End If
 
-                    ' A row of contracts (keys token/exchange/market) gets the formula's value and
+                    ' A row of contracts (keys token^exchange^market) gets the formula's value and
                     ' its state up, down or no change. A combination contract's row, whose key is
                     ' not of that form, shows the formula cell blank and read-only.
                     If mctlMWControl.GetKeys(lintLegId, -1).IndexOf(GetDictionaryValueByKey(keys.KEY_SLASH)) <> -1 Then
@@ -1675,7 +1675,7 @@ Public Class MarketWatchHelper
     Public Function getPrice(ByVal PintExchange As Integer, ByVal PintMarket As Integer, ByVal PintToken As Integer, ByVal pblnIsBuy As Boolean) As Double
         Dim lstrScripKey As String
         Dim ldblPrice As Double = 0.0
-        ' Key is "exchange/market/token", for example 1, 2, 345 give "1/2/345".
+        ' Key is "exchange^market^token", for example 1, 2, 345 give "1^2^345".
         lstrScripKey = PintExchange & GetDictionaryValueByKey(keys.KEY_SLASH) & PintMarket & GetDictionaryValueByKey(keys.KEY_SLASH) & PintToken
         ldblPrice = getPrice(lstrScripKey, pblnIsBuy)
         Return ldblPrice

@@ -182,6 +182,12 @@ Public Class MultiLegMW
         Return marrRows(CurRow).KeysTEM
     End Function
 
+    ''' <summary>The row at pintRow, Nothing past the rows.</summary>
+    Public Function GetRowInfo(ByVal pintRow As Integer) As MWRow
+        If marrRows Is Nothing OrElse pintRow < 0 OrElse pintRow >= marrRows.Length Then Return Nothing
+        Return marrRows(pintRow)
+    End Function
+
     ''' <summary>The key of the chosen cell's leg (the first leg for a formula column).</summary>
     Public Function GetCurrentKey() As String
         Dim larrKeys() As String = GetCurrentKeys()

@@ -402,12 +402,12 @@ namespace TradingServer
             }
         }
 
-        // A scrip key ends in "exchange^token" (or "expiry^exchange^token"), or is a watch row's
-        // "token/exchange/market"; a bare token has no exchange.
+        // A scrip key is "exchange^token", or a watch row's "token^exchange^market"; a bare token
+        // has no exchange.
         static string Scrip(string key)
         {
-            if (key.Contains("/")) return ExchangeId(key.Split('/')[1].Trim()) + "|" + key.Split('/')[0].Trim();
             var parts = key.Trim().Split('^');
+            if (parts.Length == 3) return ExchangeId(parts[1]) + "|" + parts[0];
             return ExchangeId(parts.Length > 1 ? parts[parts.Length - 2] : "") + "|" + parts[parts.Length - 1];
         }
 

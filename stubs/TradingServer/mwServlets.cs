@@ -239,7 +239,7 @@ namespace TradingServer
             }
         }
 
-        // Removes the rows of the scrips whose keys (token/exchange/market, comma separated) are
+        // Removes the rows of the scrips whose keys (token^exchange^market, comma separated) are
         // sent with the watch id.
         string DeleteWatchRows(Request r)
         {
@@ -250,7 +250,7 @@ namespace TradingServer
             int removed = 0;
             foreach (var watch in watches.Where(w => r.Fields.Any(f => f.Value.Trim() == w.Id.ToString())))
                 lock (watch)
-                    removed += watch.Rows.RemoveAll(row => r.Fields.Any(f => f.Value.Split(',', '~').Any(k => k.Trim() == row[3] + "/" + row[1] + "/" + row[2])));
+                    removed += watch.Rows.RemoveAll(row => r.Fields.Any(f => f.Value.Split(',', '~').Any(k => k.Trim() == row[3] + "^" + row[1] + "^" + row[2])));
             return Ok + "|" + removed + " scrips removed";
         }
 

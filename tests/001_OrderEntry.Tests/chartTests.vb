@@ -6,7 +6,7 @@ Imports Xunit
 ''' </summary>
 Public Class chartTests
 
-    ' A watch with the ACME futures contract chosen (its row's key 35001/2/2), and the ribbon's chart:
+    ' A watch with the ACME futures contract chosen (its row's key 35001^2^2), and the ribbon's chart:
     ' the chart window opens on the contract's key as the chart reads it (token^exchange^market), and
     ' its browser is sent to the chart address on the session's server, with the contract's symbol
     ' and, last, its token.

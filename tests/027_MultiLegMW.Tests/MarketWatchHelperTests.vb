@@ -48,6 +48,6 @@ Public Class MarketWatchHelperTests
         Assert.Equal(Constant.GridConstants.CellState.CELL_STATE_UP, lobjGrid.MWData_2D_Array(0)(2).State)
 
         lobjGrid.OnItemClicked(0, 1)
-        Assert.Equal("35002/2/2", lobjHelper.getCurrentlySelectedLegsKey())
+        Assert.Equal("35002^2^2", lobjHelper.getCurrentlySelectedLegsKey())
     End Sub
 End Class

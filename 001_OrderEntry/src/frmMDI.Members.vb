@@ -635,13 +635,31 @@ Partial Public Class frmMDI
             Return gobjUtilityConnParameters
         End Get
     End Property
-    Private constSecureHTTPS As Object
-    Private constHTTP As Object
-    Private gstrUserID As String
-    Private gstrAccountID As String
-    Private str_On As String
-    Private constKeyMDIUpateAppURL As Object
-    Private constKEYMDIUpdater As Object
+    ''' <summary>
+    ''' The update (UpgradeVersion): the updater's argument starts with the user's login id and
+    ''' back-office id, the scheme of the update's address is the session's, TRUE asks for an
+    ''' upgrade, the update lies in a folder of the application server, and the updater is 016's
+    ''' UpgradeVersion.exe beside the program (its command line as Shell reads it).
+    ''' </summary>
+    Private Const constSecureHTTPS As String = "https://"
+    Private Const constHTTP As String = "http://"
+    Private ReadOnly Property gstrUserID As String
+        Get
+            Return gobjUtilityLoginDetails.UserLoginId
+        End Get
+    End Property
+    Private ReadOnly Property gstrAccountID As String
+        Get
+            Return gobjUtilityLoginDetails.UserBackOfficeId
+        End Get
+    End Property
+    Private Const str_On As String = "TRUE"
+    Private Const constKeyMDIUpateAppURL As String = "/Updates"
+    Private ReadOnly Property constKEYMDIUpdater As String
+        Get
+            Return """" & IO.Path.Combine(Application.StartupPath, "UpgradeVersion.exe") & """ "
+        End Get
+    End Property
     Private gobjExchangeSpecificMWConnection As Object
     Private gobjQuoteMWConnection As Object
     Private mobjZalroro As Object
@@ -1009,7 +1027,13 @@ Partial Public Class frmMDI
     Private gobjNSEBroadcastReader As Object
     Private gblnIsConnected As Boolean
     Private gblnIsClosing As Boolean
-    Private tslConnectionStatus As Object
+    ''' <summary>The status strip's status, which the clean-up clears (a label of its own where the ribbon replaced the strip, as lblCompanyName's).</summary>
+    Private ReadOnly Property tslConnectionStatus As ToolStripStatusLabel
+        Get
+            If tsslStatus Is Nothing Then tsslStatus = New ToolStripStatusLabel()
+            Return tsslStatus
+        End Get
+    End Property
     Private ucSignalStrength As Object
     Private gthdHeartbeat As Object
     Private gobjSocketConnection As Object
@@ -1026,8 +1050,13 @@ Partial Public Class frmMDI
     Private SellValueWindow As Object
     Private BestSellWindow As Object
     Private pInstrumentID As Object
-    Private pnlLoading As Object
-    Private tmrMarketStatus As Object
+    ''' <summary>The loading panel (the login's progress panel) and the market status and clock timers, which the clean-up stops; nothing in the tree starts the two timers.</summary>
+    Private ReadOnly Property pnlLoading As Panel
+        Get
+            Return pnlProgress
+        End Get
+    End Property
+    Private ReadOnly tmrMarketStatus As New Timer
     ''' <summary>The product basket window, the one the program keeps as Settings.objBasketForm.</summary>
     Private Property ProdBasket As CommonFrontEnd.View.BasketForm
         Get
@@ -1037,7 +1066,7 @@ Partial Public Class frmMDI
             Settings.objBasketForm = value
         End Set
     End Property
-    Private tmrClock As Object
+    Private ReadOnly tmrClock As New Timer
     Private gobjIndicesReader As Object
     Private gobjTickerReader As Object
     Private gthdBroadcast As Object

@@ -220,8 +220,9 @@ Partial Public Class frmMDI
     Private Sub OpenAdminOptions(ByVal e As KeyEventArgs)
         OpenUserSettings(e, False)
     End Sub
+    ''' <summary>The corporate info analysis: the corporate information window, as the ribbon's corporate info opens it.</summary>
     Private Sub frmCorporateInfoAnalysis_Click(ByVal e As KeyEventArgs)
-        CorporateInfoAnalysis_Clicked()
+        OpenCorporateInformation(e)
     End Sub
     Private Sub cntxMntMonitorActiviyLog_Click(ByVal e As KeyEventArgs)
         OpenActivityLog(e)

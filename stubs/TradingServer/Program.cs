@@ -126,6 +126,7 @@ namespace TradingServer
         partial void AddAccountServlets();
         partial void AddBasketServlets();
         partial void AddExerciseServlets();
+        partial void AnswerFile(HttpListenerContext context, ref bool answered);
 
         public void Start(int port)
         {
@@ -147,6 +148,9 @@ namespace TradingServer
 
         void Answer(HttpListenerContext context)
         {
+            bool answered = false;
+            AnswerFile(context, ref answered);
+            if (answered) return;
             string reply;
             try
             {

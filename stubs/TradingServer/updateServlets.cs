@@ -1,0 +1,36 @@
+// The application server's update folder (/Updates), where 016's updater fetches a new version of
+// the program with a POST to <folder>/Application_Version4.zip: the stand-in makes the archive on
+// each request, a zip of the update's release notes, which the updater unpacks into the
+// program's folder.
+using System;
+using System.IO;
+using System.IO.Compression;
+using System.Net;
+using System.Text;
+
+namespace TradingServer
+{
+    partial class Server
+    {
+        const string UpdateArchive = "/Updates/Application_Version4.zip";
+
+        partial void AnswerFile(HttpListenerContext context, ref bool answered)
+        {
+            if (!context.Request.Url.AbsolutePath.EndsWith(UpdateArchive, StringComparison.OrdinalIgnoreCase)) return;
+            context.Request.InputStream.CopyTo(Stream.Null);
+            byte[] zip;
+            using (var stream = new MemoryStream())
+            {
+                using (var archive = new ZipArchive(stream, ZipArchiveMode.Create, true))
+                using (var writer = new StreamWriter(archive.CreateEntry("ReleaseNotes.txt").Open(), new UTF8Encoding(false)))
+                    writer.WriteLine("Update of " + DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss") + " from the stand-in trading server.");
+                zip = stream.ToArray();
+            }
+            context.Response.ContentType = "application/zip";
+            context.Response.ContentLength64 = zip.Length;
+            context.Response.OutputStream.Write(zip, 0, zip.Length);
+            context.Response.Close();
+            answered = true;
+        }
+    }
+}

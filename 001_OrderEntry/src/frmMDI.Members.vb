@@ -560,7 +560,12 @@ Partial Public Class frmMDI
     Private boltTabStrip_Message_Exch As Object
     Private gblnAllowFormsAsMdiDialog As Boolean
     Private objfrmMarketAlerts As frmMarketAlerts
-    Private gblnAllowEmployeeUsers As Boolean
+    ''' <summary>Whether the user manages the employees' users: the login's administrator (its admin record).</summary>
+    Private ReadOnly Property gblnAllowEmployeeUsers As Boolean
+        Get
+            Return 큕.Globals.gblnIsAdminUser
+        End Get
+    End Property
     Private blnIsLoginDone As Boolean
     Private objReConnectTimer As Object
     Private gblnIsLockForm As Boolean

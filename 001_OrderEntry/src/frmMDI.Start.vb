@@ -110,6 +110,10 @@ Partial Public Class frmMDI
         큕.퀭.쿾큯 = gobjUtilityLoginDetails : 큕.퀭.퀚쿿 = Me
         gobjUtilityEMS = 큕.Globals.gobjEMS
         If Not pblnDownloadScripMaster Then ConnectToSQLLiteMasters()
+        ' The local database's worker: its summary and the user's databases (FetchLatestMasters).
+        gobjLDBBW = New System.ComponentModel.BackgroundWorker()
+        AddHandler gobjLDBBW.DoWork, AddressOf FetchLatestMasters
+        gobjLDBBW.RunWorkerAsync()
         If pblnHasSubUsers Then InitializeAdminJunior()
         blnIsLoggedOut = False
         큕.Globals.IsLogin = True

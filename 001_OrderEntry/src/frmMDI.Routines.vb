@@ -220,8 +220,9 @@ Partial Public Class frmMDI
     Private Sub OpenAdminOptions(ByVal e As KeyEventArgs)
         OpenUserSettings(e, False)
     End Sub
+    ''' <summary>The corporate info analysis: the corporate information window, as the ribbon's corporate info opens it.</summary>
     Private Sub frmCorporateInfoAnalysis_Click(ByVal e As KeyEventArgs)
-        CorporateInfoAnalysis_Clicked()
+        OpenCorporateInformation(e)
     End Sub
     Private Sub cntxMntMonitorActiviyLog_Click(ByVal e As KeyEventArgs)
         OpenActivityLog(e)
@@ -229,12 +230,11 @@ Partial Public Class frmMDI
     ''' <summary>
     ''' Opens the chart window of the scrip key, one window a chart, as the chart holds one scrip
     ''' and IsFormAlreadyOpen finds a window by its type alone; a child of this window when the
-    ''' program runs in it, as the other chart window (mntZALVITROCharts_Click). The market watch
-    ''' joins token, exchange and market with DATA_DELIMITER, the chart's key with KEY_SEPERATOR_CHR.
+    ''' program runs in it, as the other chart window (mntZALVITROCharts_Click).
     ''' </summary>
     Private Sub OpenChart(ByVal pstrKey As String)
         Dim objfrmChart = New frmChart
-        objfrmChart.Key = pstrKey.Replace(Constants.General.DATA_DELIMITER, Constants.General.KEY_SEPERATOR_CHR)
+        objfrmChart.Key = pstrKey
         If Settings.RunningInMDI = True Then objfrmChart.MdiParent = Me
         objfrmChart.Show()
     End Sub

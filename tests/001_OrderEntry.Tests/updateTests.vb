@@ -88,4 +88,13 @@ Public Class updateTests
         lobjUser.Run()
     End Sub
 
+    ' The employee users window opens for the administrator, whose login gives him that right.
+    <Fact>
+    Public Sub TheEmployeeUsersOpenForTheAdministrator()
+        Dim lobjUser As New ProgramRun.User()
+        lobjUser.Add("the ribbon's employee users", ProgramRun.Menu("mntEmployeeUsers_Click"))
+        lobjUser.Add("the employee users window", Function(m) ProgramRun.Open(Of frmEmployeeUsers)() IsNot Nothing)
+        lobjUser.Run("ADMIN", "admin123")
+    End Sub
+
 End Class

@@ -5,10 +5,12 @@ unloads a test AppDomain that started timer threads, after all tests have report
 collection has finished and the runner stays quiet, it is stopped. A test that starts and never
 reports (a crash) counts as failed. Mono's native graphics library can abort the runner now and then
 (a native crash report in its output, no exit): the runner is then stopped and the assembly run again
-(three runs at most). Prints "N passed, N failed"; exits 1 on any failure."""
-import glob, json, os, subprocess, sys, time
+(three runs at most). Each run starts with the runner's folder (the tests' start-up folder, where the
+programs write their files) as the package left it. Prints "N passed, N failed"; exits 1 on any failure."""
+import glob, json, os, shutil, subprocess, sys, time
 
 RUNNER = glob.glob(os.path.expanduser('~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe'))[0]
+HERE = os.path.dirname(RUNNER)
 only = sys.argv[1:]
 passed = failed = 0
 for dll in sorted(glob.glob('tests/*.Tests/bin/Debug/net48/*.Tests.dll')):
@@ -17,6 +19,9 @@ for dll in sorted(glob.glob('tests/*.Tests/bin/Debug/net48/*.Tests.dll')):
         continue
     print('== ' + name, flush=True)
     for attempt in (1, 2, 3):
+        for left in glob.glob(os.path.join(HERE, '*')):
+            if not os.path.basename(left).startswith('xunit.'):
+                shutil.rmtree(left) if os.path.isdir(left) else os.remove(left)
         out = open('/tmp/xunit-%s-%d.json' % (name, os.getpid()), 'w+')
         p = subprocess.Popen(['mono', RUNNER, dll, '-noshadow', '-nologo', '-parallel', 'none', '-json'],
                              stdout=out, stderr=subprocess.STDOUT)

@@ -646,8 +646,8 @@ Partial Public Class frmMDI
     ''' upgrade, the update lies in a folder of the application server, and the updater is 016's
     ''' UpgradeVersion.exe beside the program (its command line as Shell reads it).
     ''' </summary>
-    Private Const constSecureHTTPS As String = "https://"
-    Private Const constHTTP As String = "http://"
+    Private Const constSecureHTTPS As String = Constants.Values.LinkHttps
+    Private Const constHTTP As String = Constants.Values.LinkHttp
     Private ReadOnly Property gstrUserID As String
         Get
             Return gobjUtilityLoginDetails.UserLoginId

@@ -7,7 +7,7 @@ reports (a crash) counts as failed. Mono's native graphics library can abort the
 (a native crash report in its output, no exit): the runner is then stopped and the assembly run again
 (three runs at most). Each run starts with the runner's folder (the tests' start-up folder, where the
 programs write their files) as the package left it. Prints "N passed, N failed"; exits 1 on any failure."""
-import glob, json, os, shutil, subprocess, sys, time
+import glob, json, os, shutil, subprocess, sys, tempfile, time
 
 RUNNER = glob.glob(os.path.expanduser('~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe'))[0]
 HERE = os.path.dirname(RUNNER)
@@ -22,7 +22,7 @@ for dll in sorted(glob.glob('tests/*.Tests/bin/Debug/net48/*.Tests.dll')):
         for left in glob.glob(os.path.join(HERE, '*')):
             if not os.path.basename(left).startswith('xunit.'):
                 shutil.rmtree(left) if os.path.isdir(left) else os.remove(left)
-        out = open('/tmp/xunit-%s-%d.json' % (name, os.getpid()), 'w+')
+        out = open(os.path.join(tempfile.gettempdir(), 'xunit-%s-%d.json' % (name, os.getpid())), 'w+')
         p = subprocess.Popen(['mono', RUNNER, dll, '-noshadow', '-nologo', '-parallel', 'none', '-json'],
                              stdout=out, stderr=subprocess.STDOUT)
         start = last = time.time(); size = 0; crashed = False

@@ -82,8 +82,8 @@ Partial Class frm6A_7A
     End Class
 
     Friend NotInheritable Class RadioOptions
-        Public Const N As String = "N"
-        Public Const Y As String = "Y"
+        Public Const N As String = Constants.General.C_NO
+        Public Const Y As String = Constants.General.C_YES
     End Class
 
     Friend Const Segment As String = "Segment"

@@ -25,13 +25,13 @@ Partial Public Class frmExchTrdMemLimtMod
 
     Friend Const strDefaultGroupCode As String = "strDefaultGroupCode"
 
-    Friend Const strDot As String = "."
+    Friend Const strDot As String = Constants.General.DOT
 
-    Friend Shared ReadOnly strEmpty As String = String.Empty
+    Friend Shared ReadOnly strEmpty As String = Constants.General.EMPTY_STRING
 
     Friend Const strExchangeSetLimit As String = "strExchangeSetLimit"
 
-    Friend Shared ReadOnly strFalse As String = Boolean.FalseString
+    Friend Shared ReadOnly strFalse As String = Constants.General.FALSE_VALUE
 
     Friend Const strLimitValue As String = "strLimitValue"
 
@@ -49,7 +49,7 @@ Partial Public Class frmExchTrdMemLimtMod
 
     Friend Const strTmGrpCode As String = "strTmGrpCode"
 
-    Friend Shared ReadOnly strTrue As String = Boolean.TrueString
+    Friend Shared ReadOnly strTrue As String = Constants.General.TRUE_VALUE
 
     Friend Const strValuesInLakhs As String = "strValuesInLakhs"
 

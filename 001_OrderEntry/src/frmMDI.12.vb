@@ -240,8 +240,7 @@ Partial Public Class frmMDI
 
             Dim oExcep As System.Net.HttpWebRequest
             Dim oRes As System.Net.HttpWebResponse
-            ' The file's path on the session's application server, over the request routine's protocol.
-            strDownloadUrl = If(gblnSecureConnection, Constants.Values.LinkHttps, Constants.Values.LinkHttp) & gobjUtilityConnParameters.SERVER & C_SLB_POS_DOWNLOAD_URL
+            strDownloadUrl = C_SLB_POS_DOWNLOAD_URL
             Dim strDestinationFile As String = Application.StartupPath & C_DEST_SLB_POS_FILE_NAME
 
             ' Option Strict Off lets the WebRequest returned here, and the WebResponse from

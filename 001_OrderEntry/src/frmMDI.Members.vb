@@ -59,7 +59,12 @@ Partial Public Class frmMDI
     Private Const C_CSV_FILE As String = "csv"
     Private Const C_SBLPOS_FILE_NAME As String = "SLBPOS"
     Private Const C_DEST_SLB_POS_FILE_NAME As String = "\SLBPOS.zip"
-    Private Const C_SLB_POS_DOWNLOAD_URL As String = "/SLBPOS.zip"
+    ''' <summary>The SLB position archive's address on the session's application server, over the request routine's protocol.</summary>
+    Private ReadOnly Property C_SLB_POS_DOWNLOAD_URL As String
+        Get
+            Return If(gblnSecureConnection, Constants.Values.LinkHttps, Constants.Values.LinkHttp) & gobjUtilityConnParameters.SERVER & "/SLBPOS.zip"
+        End Get
+    End Property
     Private Const LATESTMASTERPATH As String = "\"
     Private Const LATESTMASTERDOWNLOADPATH As String = "\Masters.zip"
     Private Const HELP_COMMAND_PREFIX As String = ""

@@ -16,12 +16,7 @@ Partial Public Class frmMultiLegMW_1
     Implements IBaseForm
 
     Private mintMWColumnId, mintMWROWId As Integer
-    ''' <summary>The watch's helper, the one its rows fill (mMarketWatchHelper).</summary>
-    Private ReadOnly Property mobjMarketWatchHelper As MultiLegMW.MarketWatchHelper
-        Get
-            Return mMarketWatchHelper
-        End Get
-    End Property
+    Private mobjMarketWatchHelper As MultiLegMW.MarketWatchHelper
     Private mblnFormOpen, mblnFormIsInEdit As Boolean
     Private mobjMultiLegMarketWatchController As MarketWatchController
 

@@ -803,6 +803,7 @@ Partial Class frmMultiLegMW_1
     Friend Sub SetMessage(ByVal pstrMessage As String)
         mMarketWatchHelper = New MultiLegMW.MarketWatchHelper(pstrMessage, ctlMarketWatch)
         mMarketWatchHelper.GetDataFromServer = gobjGetDataForStocks
+        mobjMarketWatchHelper = mMarketWatchHelper
     End Sub
 
     Friend SFE As Object

@@ -236,9 +236,7 @@ Partial Public Class frmUser
 
     ''' <summary>The controls of a panel in the window's font at the size given.</summary>
     Friend Sub G_SetcpPanel(ByVal pobjPanel As Control, ByVal pdecFontSize As Decimal)
-        For Each lobjControl As Control In pobjPanel.Controls
-            lobjControl.Font = New Font(Font.FontFamily, CSng(pdecFontSize))
-        Next
+        큕.Globals.ApplyFontSize(pobjPanel, pdecFontSize)
     End Sub
 
     ''' <summary>The back-office id of the logged-in user.</summary>

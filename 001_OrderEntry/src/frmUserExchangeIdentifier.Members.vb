@@ -21,9 +21,7 @@ Partial Public Class frmUserExchangeIdentifier
 
     ''' <summary>The controls of a panel in the window's font at the size given.</summary>
     Friend Sub ResizeForm(ByVal pobjPanel As Control, ByVal pdecFontSize As Decimal)
-        For Each lobjControl As Control In pobjPanel.Controls
-            lobjControl.Font = New Font(Font.FontFamily, CSng(pdecFontSize))
-        Next
+        큕.Globals.ApplyFontSize(pobjPanel, pdecFontSize)
     End Sub
 
     ''' <summary>The session's exchanges, markets and segments.</summary>

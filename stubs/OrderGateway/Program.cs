@@ -9,7 +9,7 @@
 // download gets the trades of the day of the logged-on trader, one message each, and then the end of
 // the download. A keep-alive is not answered. Masters/Settings.sqlite is a stand-in of the front
 // end's masters (the exchange's masters are a host's data) holding a few equity scrips to trade in;
-// the front end's start puts it in its working folder.
+// the README's start copies it into the front end's working folder.
 //   OrderGateway.exe [port (6001)] [Messages.xml (the copy beside the program)]
 using System;
 using System.Collections.Generic;

@@ -1,7 +1,8 @@
 // The requests of the main program's user administration windows: the user's formulas, the
-// preferred exchange of each market, the users' identifiers at the exchanges and the 6A/7A
-// entries. Kept in memory, from what the client sends; the 6A/7A request and its fields are named
-// by placeholders (their names are not in the client's tree), so it is read by position.
+// preferred exchange of each market and the users' identifiers at the exchanges, kept in memory
+// from what the client sends, and the 6A/7A entries, numbered and answered; the 6A/7A request and
+// its fields are named by placeholders (their names are not in the client's tree), so it is read by
+// position.
 using System;
 using System.Collections.Generic;
 using System.Globalization;

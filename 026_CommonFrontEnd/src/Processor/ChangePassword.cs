@@ -46,18 +46,18 @@ namespace CommonFrontEnd.Processor
                 ChangePasswordReply changePassword = new ChangePasswordReply();
                 changePassword.ReplyCode = changePasswordReply.ReplyCode;
                 changePassword.ReplyMsg = changePasswordReply.ReplyMsg;
+                if (MemoryManager.ChangePassordResAction != null)
+                {
+
+                    MemoryManager.ChangePassordResAction(changePassword);
+
+                }
                 // The trader's own change, once accepted, gives the session the new password
                 // (the one the change window's click kept), which the next change checks against.
                 if (SIngletonClass.GETInstance.TraderId == SIngletonClass.GETInstance.RequestTraderId)
                 {
                     if (changePassword.ReplyCode == 0)
                         SIngletonClass.GETInstance.DecryptedPassword = ViewModel.Login.ChangePasswordViewModel.NewPassword;
-                }
-                if (MemoryManager.ChangePassordResAction != null)
-                {
-
-                    MemoryManager.ChangePassordResAction(changePassword);
-
                 }
             }
             catch(Exception ex)

@@ -330,8 +330,9 @@ namespace CommonFrontEnd.ViewModel.Touchline
                     newTab.FontFamily = new FontFamily("Segoe UI");
                     newTab.FontWeight = FontWeights.Bold;
                     tabControl.Items.Add(newTab);
-                    // A user-defined watch's tab, whose selection reads the watch's file.
+                    // A user-defined watch's tab, whose selection reads the file of the watch it keeps.
                     newTab.Name = MarketWatchModel.DefaultProfileName.UserDefine.ToString();
+                    newTab.Tag = ScripProfComboSelectedItem;
                     newTab.IsSelected = true;
                     TitleTouchLine = "TouchLine: " + CurrentTabSlected + "- (" + ObjTouchlineDataCollection.Count + ")";
                 }

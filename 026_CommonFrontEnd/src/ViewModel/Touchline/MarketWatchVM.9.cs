@@ -340,7 +340,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
                             // No server reply: the rows come from the file of the tab's watch,
                             // the one CookTouchLineData reads by TabType.
                             string tabType = TabType;
-                            TabType = TabName;
+                            TabType = (string)((FrameworkElement)Tab.SelectedItem).Tag;
                             CookTouchLineData(null);
                             TabType = tabType;
                             FileType = MarketWatchModel.FileType.UserDefine.ToString();

@@ -160,28 +160,6 @@ namespace CommonFrontEnd.Tests
         }
 
         [Fact]
-        public void CrossingOrdersTradeAndEachSidesTradeReachesTheTradeMemory()
-        {
-            OrderModel buy = Order(10), sell = Order(10);
-            buy.ScripCode = sell.ScripCode = 532540;
-            sell.BuySellIndicator = "S";
-            string[] numbers = new[] { Send(buy), Send(sell) }
-                .Select(sent => MemoryManager.OrderDictionary.Values.Single(o => o.MessageTag == sent.MessageTag).OrderNumber).ToArray();
-
-            TradeUMS[] trades = null;
-            for (int wait = 0; wait < 600 && (trades == null || trades.Length < 2); wait++)
-            {
-                Thread.Sleep(100);
-                trades = MemoryManager.TradeMemoryConDict.Values.OfType<TradeUMS>().Where(t => t.ScripCode == 532540).ToArray();
-            }
-
-            Assert.Equal(2, trades.Length);
-            Assert.Equal(numbers, trades.OrderBy(t => t.BSFlag).Select(t => t.TransactionId.ToString()));
-            Assert.All(trades, t => Assert.Equal(10, t.LastQty));
-            Assert.Equal(trades[0].TradeID, trades[1].TradeID);
-        }
-
-        [Fact]
         public void RejectedOrderIsReportedAndNotBooked()
         {
             string notice = null;

@@ -180,30 +180,6 @@ Public Class basketTests
         Assert.Equal({"40001|GUARSEED|OPTFUT|EXERCISE|10"}, lobjRows.Select(Function(r) String.Join("|", r.Split("|"c).Skip(1))))
     End Sub
 
-    ' The terminal locked from the menu and unlocked with the login password locks again from the
-    ' menu (the unlock restarts the idle-lock timer and lets the terminal lock anew).
-    <Fact>
-    Public Sub TheUnlockedTerminalLocksAgain()
-        Dim lobjWait As New ProgramRun.Wait()
-        Dim lintLocked As Integer
-        Dim Lock As Func(Of frmMDI, Boolean) = Function(main)
-                                                   main.BeginInvoke(New System.Action(Sub() ProgramRun.Menu("winLockTerminal_Click")(main)))
-                                                   Return True
-                                               End Function
-        Dim Unlock As Func(Of frmMDI, Boolean) = InWindow(Of frmLockTerminal)(Function(f)
-                                                                                 lintLocked += 1
-                                                                                 f.txtPassword.Text = "demo123"
-                                                                                 f.BeginInvoke(New System.Action(AddressOf f.btnLogin.PerformClick))
-                                                                                 Return True
-                                                                             End Function)
-        Dim Unlocked As Func(Of frmMDI, Boolean) = Function(main) Not Application.OpenForms.OfType(Of frmLockTerminal)().Any(Function(f) f.Visible)
-        Using New ProgramRun.StandInSetup()
-            ProgramRun.LogIn("DEMO", "demo123", False, Steps(lobjWait, New List(Of String), Lock, Unlock, Unlocked, Lock, Unlock, Unlocked))
-        End Using
-        lobjWait.Check()
-        Assert.Equal(2, lintLocked)
-    End Sub
-
     ' The ELRANIX stocks page opens at the address that ends with the session's login key.
     <Fact>
     Public Sub TheELRANIXPageOpensWithTheSessionsLoginKey()

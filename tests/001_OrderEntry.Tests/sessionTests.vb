@@ -101,11 +101,13 @@ Public Class sessionTests
     End Sub
 
     ' The terminal locked from the menu stays locked after a wrong password, with the window's
-    ' refusal, and opens to the login password.
+    ' refusal, and opens to the login password; unlocked, it locks again from the menu (the unlock
+    ' restarts the idle-lock timer and lets the terminal lock anew).
     <Fact>
     Public Sub TheLockedTerminalOpensOnlyToTheLoginPassword()
         Dim lobjUser As New User()
-        lobjUser.Steps.AddRange({Menu("winLockTerminal_Click"), Unlock("wrong1"), Shown(lobjUser, 1), Unlock("demo123"), Closed(Of frmLockTerminal)()})
+        lobjUser.Steps.AddRange({Menu("winLockTerminal_Click"), Unlock("wrong1"), Shown(lobjUser, 1), Unlock("demo123"), Closed(Of frmLockTerminal)(),
+            Menu("winLockTerminal_Click"), Unlock("demo123"), Closed(Of frmLockTerminal)()})
         lobjUser.Run()
         Assert.True(lobjUser.Finished)
         Assert.Single(lobjUser.Messages)

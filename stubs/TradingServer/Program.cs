@@ -108,6 +108,7 @@ namespace TradingServer
             AddMarginServlets();
             AddAccountServlets();
             AddBasketServlets();
+            AddBasketFormServlets();
             AddExerciseServlets();
             AddDownloadServlets();
             AddUserAdminServlets();
@@ -130,6 +131,7 @@ namespace TradingServer
         partial void AddMarginServlets();
         partial void AddAccountServlets();
         partial void AddBasketServlets();
+        partial void AddBasketFormServlets();
         partial void AddExerciseServlets();
         partial void AddDownloadServlets();
         partial void AddUserAdminServlets();

@@ -30,6 +30,14 @@ namespace System.Windows
     }
 
     public enum MessageBoxButton { OK = 0, OKCancel = 1, YesNoCancel = 3, YesNo = 4 }
+    public enum MessageBoxImage { None = 0, Question = 32 }
+    public enum MessageBoxResult { None = 0, OK = 1, Cancel = 2, Yes = 6, No = 7 }
+
+    public static class MessageBox
+    {
+        public static MessageBoxResult Show(string text) => throw Wpf.NotHere();
+        public static MessageBoxResult Show(string text, string caption, MessageBoxButton button, MessageBoxImage icon) => throw Wpf.NotHere();
+    }
 }
 
 namespace System.Windows.Interop
@@ -65,11 +73,14 @@ namespace System.Windows.Controls
     public class Label : ContentControl { }
     public class Button : ContentControl { }
     public class ItemsControl : Control { }
-    public class ComboBox : ItemsControl { }
-    public class ListBox : ItemsControl { }
+    public class ComboBox : System.Windows.Controls.Primitives.Selector
+    {
+        public string Text { get; set; }
+    }
+    public class ListBox : System.Windows.Controls.Primitives.Selector { }
     public class MenuItem : ItemsControl { }
     public class ContextMenu : ItemsControl { }
-    public class DataGrid : ItemsControl { }
+    public class DataGrid : System.Windows.Controls.Primitives.Selector { }
     public class TabControl : ItemsControl { }
     public class TextBox : Control { }
     public class DatePicker : Control { }
@@ -79,4 +90,12 @@ namespace System.Windows.Controls
     public class Border : Decorator { }
     public class TextBlock : FrameworkElement { }
     public class Image : FrameworkElement { }
+}
+
+namespace System.Windows.Controls.Primitives
+{
+    public class Selector : ItemsControl
+    {
+        public int SelectedIndex { get; set; }
+    }
 }

@@ -9,11 +9,10 @@ Partial Class frmDownloadTouchLineScripts
     Friend ReadOnly BOLTPlusAutoTraderObjectCollection As New SessionObjects
 
     Friend NotInheritable Class SessionObjects
-        ''' <summary>The market watches of the login (Globals.gcolMarketWatch), made empty when the user has none.</summary>
+        ''' <summary>The market watches of the login, as the watch list reads them (made empty when the user has none).</summary>
         Public ReadOnly Property colMarketWatch As ZALRORO.LocalMarketWatch.MarketWatchCollection
             Get
-                If 큕.Globals.gcolMarketWatch Is Nothing Then 큕.Globals.gcolMarketWatch = New ZALRORO.LocalMarketWatch.MarketWatchCollection()
-                Return 큕.Globals.gcolMarketWatch
+                Return New frmListMarketWatch.MarketWatchConfiguration().MarketWatch
             End Get
         End Property
     End Class

@@ -16,7 +16,7 @@ Public Class basketTests
     ''' minute at most; a message box that opens meanwhile is read into the texts given and answered
     ''' Yes or OK.
     ''' </summary>
-    Private Shared Function Steps(ByVal pobjWait As ProgramRun.Wait, ByVal pobjTexts As List(Of String), ByVal ParamArray pobjSteps() As Func(Of frmMDI, Boolean)) As Func(Of frmMDI, List(Of String), Boolean)
+    Friend Shared Function Steps(ByVal pobjWait As ProgramRun.Wait, ByVal pobjTexts As List(Of String), ByVal ParamArray pobjSteps() As Func(Of frmMDI, Boolean)) As Func(Of frmMDI, List(Of String), Boolean)
         Dim lintStep As Integer = 0
         Dim lblnBusy As Boolean
         Return Function(main, texts)
@@ -44,7 +44,7 @@ Public Class basketTests
     End Function
 
     ''' <summary>Does what the user does in the open window of the type, once it is open and ready.</summary>
-    Private Shared Function InWindow(Of T As Form)(ByVal pobjDo As Func(Of T, Boolean)) As Func(Of frmMDI, Boolean)
+    Friend Shared Function InWindow(Of T As Form)(ByVal pobjDo As Func(Of T, Boolean)) As Func(Of frmMDI, Boolean)
         Return Function(main)
                    Dim lobjWindow As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
                    Return lobjWindow IsNot Nothing AndAlso pobjDo(lobjWindow)

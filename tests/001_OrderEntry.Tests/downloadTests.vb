@@ -9,43 +9,6 @@ Imports Xunit
 ''' </summary>
 Public Class downloadTests
 
-    ''' <summary>
-    ''' A job as steps, each tried on the program's thread after a tick until it returns True, for a
-    ''' minute at most; a message that opens meanwhile is read (its texts joined) into the texts
-    ''' given and answered OK.
-    ''' </summary>
-    Friend Shared Function Steps(ByVal pobjWait As ProgramRun.Wait, ByVal pobjTexts As List(Of String), ByVal ParamArray pobjSteps() As Func(Of frmMDI, Boolean)) As Func(Of frmMDI, List(Of String), Boolean)
-        Dim lintStep As Integer = 0
-        Dim lblnBusy As Boolean
-        Return Function(main, texts)
-                   Dim lobjModal As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.Modal)
-                   If lobjModal IsNot Nothing Then
-                       pobjTexts.Add(String.Join(" ", ProgramRun.Texts(lobjModal)))
-                       ProgramRun.Buttons(lobjModal).First().PerformClick()
-                       Return False
-                   End If
-                   If lintStep >= pobjSteps.Length OrElse pobjWait.Over("step " & (lintStep + 1) & " of the job; texts shown: " & String.Join(" / ", pobjTexts)) Then Return True
-                   If lblnBusy Then Return False
-                   lblnBusy = True
-                   main.BeginInvoke(New System.Action(Sub()
-                                                   Try
-                                                       If pobjSteps(lintStep)(main) Then lintStep += 1
-                                                   Finally
-                                                       lblnBusy = False
-                                                   End Try
-                                               End Sub))
-                   Return False
-               End Function
-    End Function
-
-    ''' <summary>Does what the user does in the open window of the type, once it is open.</summary>
-    Friend Shared Function InWindow(Of T As Form)(ByVal pobjDo As Func(Of T, Boolean)) As Func(Of frmMDI, Boolean)
-        Return Function(main)
-                   Dim lobjWindow As T = ProgramRun.Open(Of T)()
-                   Return lobjWindow IsNot Nothing AndAlso pobjDo(lobjWindow)
-               End Function
-    End Function
-
     ''' <summary>A step that waits until a message holding the text has shown.</summary>
     Friend Shared Function Shown(ByVal pobjTexts As List(Of String), ByVal pstrText As String) As Func(Of frmMDI, Boolean)
         Return Function(main) pobjTexts.Any(Function(t) t.Contains(pstrText))
@@ -71,15 +34,15 @@ Public Class downloadTests
         Dim lobjLines As String() = {}
         Try
             Using New ProgramRun.StandInSetup()
-                ProgramRun.LogIn("DEMO", "demo123", False, Steps(lobjWait, lobjTexts,
+                ProgramRun.LogIn("DEMO", "demo123", False, basketTests.Steps(lobjWait, lobjTexts,
                     Function(main)
                         mwTests.MakeWatch("Futures")
                         mwTests.Trade("35001", "105.25")
                         Return True
                     End Function))
-                ProgramRun.LogIn("DEMO", "demo123", False, Steps(lobjWait, lobjTexts,
+                ProgramRun.LogIn("DEMO", "demo123", False, basketTests.Steps(lobjWait, lobjTexts,
                     ProgramRun.Menu("mntDownloadTouchLineScripts_Click"),
-                    InWindow(Of frmDownloadTouchLineScripts)(Function(f)
+                    basketTests.InWindow(Of frmDownloadTouchLineScripts)(Function(f)
                                                                  f.cmbMarketWatch.SelectedItem = "Futures"
                                                                  f.btnDownloadTouchLine.PerformClick()
                                                                  Return True
@@ -106,7 +69,7 @@ Public Class downloadTests
         Dim lstrSaved As String = Nothing
         Dim lstrFolder As String = Application.StartupPath & frmDownloadOrders.String_1
         Using New ProgramRun.StandInSetup()
-            ProgramRun.LogIn("DEMO", "demo123", False, Steps(lobjWait, lobjTexts,
+            ProgramRun.LogIn("DEMO", "demo123", False, basketTests.Steps(lobjWait, lobjTexts,
                 Function(main)
                     ProgramRun.Post(Constants.OrderConstants.URL_ADD_ORDER, Constants.OrderBean.f_BuySellIndicator, Constants.General.BUY, Constants.OrderBean.f_Volume, "10",
                                     Constants.OrderBean.f_Price, "100", Constants.OrderBean.f_Token, "22", Constants.OrderBean.f_Symbol, "ACC",
@@ -114,14 +77,14 @@ Public Class downloadTests
                     Return True
                 End Function,
                 ProgramRun.Menu("DownloadOrdersToolStripMenuItem_Click"),
-                InWindow(Of frmDownloadOrders)(Function(f)
+                basketTests.InWindow(Of frmDownloadOrders)(Function(f)
                                                    f.ctlBackOffice.SetTxtBackOfficeId = "DEMO"
                                                    f.cboExchange.SelectedItem = Constants.General.EX_NSE
                                                    f.cboMarket.SelectedItem = Constants.General.MKT_EQUITY
                                                    f.btnDownload.PerformClick()
                                                    Return True
                                                End Function),
-                InWindow(Of frmDownloadOrders)(Function(f)
+                basketTests.InWindow(Of frmDownloadOrders)(Function(f)
                                                    If lobjTexts.Count = 0 Then Return False
                                                    lstrSaved = f.SaveDwnldOrders.FileName
                                                    Return True
@@ -145,11 +108,11 @@ Public Class downloadTests
         Dim lobjLines As String() = {}
         Try
             Using New ProgramRun.StandInSetup()
-                ProgramRun.LogIn("DEMO", "demo123", False, Steps(lobjWait, lobjTexts,
+                ProgramRun.LogIn("DEMO", "demo123", False, basketTests.Steps(lobjWait, lobjTexts,
                     Deposit("DEMO", "5000"),
                     Deposit("OTHER", "700"),
                     ProgramRun.Menu("DownloadBankTransactionsToolStripMenuItem_Click"),
-                    InWindow(Of frmDownloadBankTransaction)(Function(f)
+                    basketTests.InWindow(Of frmDownloadBankTransaction)(Function(f)
                                                                 f.ctlBackOffice.SetTxtBackOfficeId = "DEMO"
                                                                 f.dtpStartDateTime.Checked = False
                                                                 f.dtpEndDateTime.Checked = False
@@ -178,10 +141,10 @@ Public Class downloadTests
         Dim lobjFiles As New Dictionary(Of String, String)
         Try
             Using New ProgramRun.StandInSetup()
-                ProgramRun.LogIn("DEMO", "demo123", False, Steps(lobjWait, lobjTexts,
+                ProgramRun.LogIn("DEMO", "demo123", False, basketTests.Steps(lobjWait, lobjTexts,
                     Deposit("DEMO", "5000"),
                     ProgramRun.Menu("DownloadPaymentReleaseToolStripMenuItem_Click"),
-                    InWindow(Of frmDownloadPaymentRelease)(Function(f)
+                    basketTests.InWindow(Of frmDownloadPaymentRelease)(Function(f)
                                                                If f.cboBank.Items.Count = 0 Then Return False
                                                                f.cboBank.SelectedIndex = f.cboBank.FindStringExact("NSDL")
                                                                f.dtpDateTime.Checked = True
@@ -211,29 +174,29 @@ Public Class downloadTests
         Dim lobjTexts As New List(Of String)
         Dim lobjLists As New List(Of String)
         Dim lstrEdited As String = Nothing
-        Dim lobjAdd = Function(pstrNumber As String) InWindow(Of frmAddDMatAccountNumber)(Function(f)
+        Dim lobjAdd = Function(pstrNumber As String) basketTests.InWindow(Of frmAddDMatAccountNumber)(Function(f)
                                                                                                f.btnADD.PerformClick()
                                                                                                f.txtAccountNumber.Text = pstrNumber
                                                                                                f.btnAddAccountNo.PerformClick()
                                                                                                Return True
                                                                                            End Function)
         ' The list once it shows the number given first: its rows, each number and main flag.
-        Dim lobjListed = Function(pstrFirst As String) InWindow(Of frmAddDMatAccountNumber)(Function(f)
+        Dim lobjListed = Function(pstrFirst As String) basketTests.InWindow(Of frmAddDMatAccountNumber)(Function(f)
                                                                                                  If f.lstListView.Items.Count < 2 OrElse f.lstListView.Items(0).Text <> pstrFirst Then Return False
                                                                                                  lobjLists.Add(String.Join(", ", f.lstListView.Items.Cast(Of ListViewItem)().Select(Function(i) i.SubItems(0).Text & " " & i.SubItems(1).Text)))
                                                                                                  Return True
                                                                                              End Function)
         Using New ProgramRun.StandInSetup()
-            ProgramRun.LogIn("DEMO", "demo123", False, Steps(lobjWait, lobjTexts,
+            ProgramRun.LogIn("DEMO", "demo123", False, basketTests.Steps(lobjWait, lobjTexts,
                 ProgramRun.Menu("AddDMATAccountNumberToolStripMenuItem_Click"),
-                InWindow(Of frmAddDMatAccountNumber)(Function(f)
+                basketTests.InWindow(Of frmAddDMatAccountNumber)(Function(f)
                                                          f.ctlBackOfficeIdControl.SetTxtBackOfficeId = "DEMO"
                                                          Return True
                                                      End Function),
                 lobjAdd("IN30012345678901"),
                 lobjAdd("IN30012345678902"),
                 lobjListed("IN30012345678901"),
-                InWindow(Of frmAddDMatAccountNumber)(Function(f)
+                basketTests.InWindow(Of frmAddDMatAccountNumber)(Function(f)
                                                          f.lstListView.Items(0).Checked = True
                                                          f.btnEDIT.PerformClick()
                                                          lstrEdited = f.txtAccountNumber.Text
@@ -276,10 +239,10 @@ Public Class slbTests
         Dim lobjTexts As New List(Of String)
         Dim lstrRow As String = Nothing
         Using New ProgramRun.StandInSetup()
-            ProgramRun.LogIn("DEMO", "demo123", False, downloadTests.Steps(lobjWait, lobjTexts,
+            ProgramRun.LogIn("DEMO", "demo123", False, basketTests.Steps(lobjWait, lobjTexts,
                 AddressOf Traded,
                 ProgramRun.Menu("mnuMySLBOI_Click"),
-                downloadTests.InWindow(Of frmListSLBOI)(Function(f)
+                basketTests.InWindow(Of frmListSLBOI)(Function(f)
                                                             If f.ctlSLBOI.GetItemCount() = 0 Then Return False
                                                             lstrRow = String.Join(" ", Enumerable.Range(0, 4).Select(Function(c) f.ctlSLBOI.GetItemAt(0, c)))
                                                             Return True
@@ -299,7 +262,7 @@ Public Class slbTests
         Dim lobjLines As String() = {}
         Try
             Using New ProgramRun.StandInSetup()
-                ProgramRun.LogIn("DEMO", "demo123", False, downloadTests.Steps(lobjWait, lobjTexts,
+                ProgramRun.LogIn("DEMO", "demo123", False, basketTests.Steps(lobjWait, lobjTexts,
                     AddressOf Traded,
                     ProgramRun.Menu("mnuMySLBNewTradeDWD_Click"),
                     Function(main) File.Exists(lstrFile)))

@@ -1,7 +1,6 @@
 using System;
 using System.ComponentModel;
 using System.Threading;
-using System.Windows.Threading;
 using CommonFrontEnd.Controller;
 using CommonFrontEnd.Model;
 using CommonFrontEnd.Processor;
@@ -18,36 +17,12 @@ namespace CommonFrontEnd.Tests
     /// which Mono can't make; past its checks it fills the request through the view model and
     /// sends it with Processor.ChangePassword, as here.
     /// </summary>
-    [Collection(GatewayCollection.Name)]
-    public class ChangePasswordWindowTests
+    public partial class GatewayTests
     {
-        readonly GatewayFixture gateway;
-
-        public ChangePasswordWindowTests(GatewayFixture fixture)
+        /// <summary>A trader's logon (GatewayTests' own), leaving the session as the login screen does.</summary>
+        void LogonToSession(uint trader, string password)
         {
-            gateway = fixture;
-        }
-
-        /// <summary>Runs an action on the screens' thread and waits up to a minute for what it names.</summary>
-        void RunAndWait(Action action, WaitHandle done, string what)
-        {
-            gateway.Screens.BeginInvoke(DispatcherPriority.Normal, action);
-            Assert.True(done.WaitOne(60000), "waited a minute for " + what);
-        }
-
-        /// <summary>A trader's logon, leaving the session as the login screen does.</summary>
-        void Logon(uint trader, string password)
-        {
-            LogonRequest request = new LogonRequest { MemberID = 310, TraderID = trader, Password = password, EquitySegChk = true };
-            LogonReply reply = null;
-            ManualResetEvent done = new ManualResetEvent(false);
-            MemoryManager.OnLogonReplyReceived = r => { reply = r; done.Set(); };
-            RunAndWait(() =>
-            {
-                SenderController.GetInstance.CheckAvailableMemory(new UserRegistration().Convert(request));
-                SenderController.GetInstance.CheckAvailableMemory(new LogOn().Convert(request));
-            }, done, "the logon reply");
-            Assert.Equal(0, reply.ReplyCode);
+            Assert.Equal(0, Logon(trader, password).ReplyCode);
             SessionData.GETInstance.MemberId = 310;
             SessionData.GETInstance.TraderId = trader;
             SessionData.GETInstance.DecryptedPassword = password;
@@ -88,7 +63,7 @@ namespace CommonFrontEnd.Tests
         [Fact]
         public void WindowShowsTheGatewaysReplyAndAnAcceptedPasswordIsTheOneTheNextChangeChecks()
         {
-            Logon(4481, "first123");
+            LogonToSession(4481, "first123");
             ChangePasswordViewModel window = new ChangePasswordViewModel();
 
             Assert.Contains("does not match", Change(window, "wrong123", "second12"));

@@ -401,11 +401,8 @@ namespace TradingServer
                 int first = code == "OPEN" || code == "CLOSE" ? 4 : 3;
                 if (!code.StartsWith("OPEN") && !code.StartsWith("CLOSE")) continue;
                 var scrips = parts.Skip(first).SelectMany(p => p.Split('~', ',')).Where(p => p.Trim().Length > 0).Select(code.EndsWith("MBP") ? (Func<string, string>)PictureScrip : Scrip).ToList();
-                lock (session)
-                {
-                    if (code.StartsWith("CLOSE")) { if (scrips.Count == 0) session.Scrips.Clear(); scrips.ForEach(s => session.Scrips.Remove(s)); }
-                    else foreach (var s in scrips) if (session.Scrips.Add(s)) session.Feed.Enqueue(s.StartsWith("MBP|") ? MarketPicture(s) : Touchline(s.Split('|')[0], s.Split('|')[1]));
-                }
+                if (code.StartsWith("CLOSE")) lock (session) { if (scrips.Count == 0) session.Scrips.Clear(); scrips.ForEach(s => session.Scrips.Remove(s)); }
+                else Subscribe(session, scrips);
             }
             lock (session)
             {
@@ -413,6 +410,14 @@ namespace TradingServer
                 while (read && session.Feed.Count > 0) lines.Add(FeedLine(session.Feed.Dequeue()));
                 return string.Join("~", lines);
             }
+        }
+
+        // The session follows these scrips from now on; each new one's touchline (or market
+        // picture) is queued at once.
+        void Subscribe(Session session, IEnumerable<string> scrips)
+        {
+            lock (session)
+                foreach (var s in scrips) if (session.Scrips.Add(s)) session.Feed.Enqueue(s.StartsWith("MBP|") ? MarketPicture(s) : Touchline(s.Split('|')[0], s.Split('|')[1]));
         }
 
         // A scrip key is "exchange^token", or a watch row's "token^exchange^market"; a bare token

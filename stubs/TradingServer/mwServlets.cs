@@ -216,7 +216,8 @@ namespace TradingServer
 
         // A row of scrips added from the scrip bar: the number of legs, then twelve values a leg
         // (watch id, market, exchange, token, symbol, series, instrument, expiry, strike, option
-        // type, row number, leg). Answers the row as LoadWatch does.
+        // type, row number, leg). Answers the row as LoadWatch does; the session that added it
+        // follows its scrips on the feed, as after the watch's OPEN.
         string AddWatchRow(Request r)
         {
             if (r.Session == null) return Failed + "|Not logged in";
@@ -235,6 +236,7 @@ namespace TradingServer
             {
                 if (watch.Rows.Any(w => w.Skip(1).SequenceEqual(row.Skip(1)))) return Failed + "|The scrip is already in the market watch";
                 watch.Rows.Add(row.ToArray());
+                Subscribe(r.Session, Enumerable.Range(0, legs).Select(l => Scrip(row[3 + l * 3] + "^" + row[1 + l * 3] + "^" + row[2 + l * 3])));
                 return WatchReply(r.Session, watch, new[] { row.ToArray() });
             }
         }

@@ -12,7 +12,7 @@ Public Class mastersTests
     ' The user's default watch is saved at a first login; at the next, the login's download brings
     ' the archive's masters and opens the default watch, where F4's scrip bar adds the archive's
     ' NSE equity ACME (token 500): the row checks it against the masters, the server adds it to the
-    ' watch and the window shows its row.
+    ' watch and the window shows its row, which follows the scrip's next trade on the feed.
     <Fact>
     Public Sub TheDownloadedMastersHoldTheScripThatTheScripBarAddsToTheDefaultWatch()
         Dim lobjWatch As frmMultiLegMW_1 = Nothing
@@ -43,17 +43,22 @@ Public Class mastersTests
                             lintStep = 1
                         Case 1
                             If lobjWatch.ctlMarketWatch.MaxRow = 0 OrElse lobjWatch.ctlMarketWatch.GetCellData(0, 0) = "" Then Return lobjWait.Over("the scrip's row in the watch")
+                            mwTests.Trade("500", "42.50", Constants.General.MKT_EQUITY_VALUE)
                             lintStep = 2
                         Case 2
+                            If lobjWatch.ctlMarketWatch.GetCellData(0, 1) <> "4250" AndAlso Not lobjWait.Over("the row's last price 4250") Then Return False
+                            lintStep = 3
+                        Case 3
                             Return mwTests.CloseWatch(main, lobjWatch) OrElse lobjWait.Over("the watch to close")
                     End Select
                     Return False
                 End Function)
         End Using
         lobjWait.Check()
-        Assert.True(lintStep = 2, "the windows said: " & String.Join(" # ", lobjTexts))
+        Assert.True(lintStep = 3, "the windows said: " & String.Join(" # ", lobjTexts))
         Assert.Equal(1, lobjWatch.ctlMarketWatch.MaxRow)
         Assert.Equal("500", lobjWatch.ctlMarketWatch.GetCellData(0, 0))
+        Assert.Equal("4250", lobjWatch.ctlMarketWatch.GetCellData(0, 1))
     End Sub
 
     ' A download from an FTP server that doesn't answer leaves the masters beside the program as

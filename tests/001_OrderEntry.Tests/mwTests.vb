@@ -25,13 +25,13 @@ Public Class mwTests
         Return lintId
     End Function
 
-    ' A buy and a sell of the scrip at one price trade on the server, whose feed sends the
-    ' scrip's touchline to the sessions that asked for it.
-    Friend Shared Sub Trade(ByVal pstrToken As String, ByVal pstrPrice As String)
+    ' A buy and a sell of the NSE scrip (derivatives unless another market is given) at one price
+    ' trade on the server, whose feed sends the scrip's touchline to the sessions that asked for it.
+    Friend Shared Sub Trade(ByVal pstrToken As String, ByVal pstrPrice As String, Optional ByVal pstrMarket As String = "2")
         For Each lstrSide As String In {Constants.General.BUY, Constants.General.SELL}
             modMDI.GetDataFromServer(Constants.OrderConstants.URL_ADD_ORDER,
                 {Constants.OrderBean.f_BuySellIndicator, Constants.OrderBean.f_Volume, Constants.OrderBean.f_Price, Constants.OrderBean.f_Token, Constants.OrderBean.f_Exchange, Constants.OrderBean.f_Market, "", ""},
-                {lstrSide, "50", pstrPrice, pstrToken, "2", "2", "", ""})
+                {lstrSide, "50", pstrPrice, pstrToken, "2", pstrMarket, "", ""})
         Next
     End Sub
 

@@ -135,7 +135,8 @@ Namespace ContractSelector
     End Class
 
     ''' <summary>
-    ''' Picks an equity contract by symbol: the contract's series (the series layout) or scrip code
+    ''' Picks an equity contract by symbol, or by its ZALVITRO scrip code typed in the scrip-code
+    ''' layout (Enter or leaving the box): the contract's series (the series layout) or scrip code
     ''' (the scrip-code layout) and its company name are shown with it.
     ''' </summary>
     Public Class EQContractSelector
@@ -163,6 +164,7 @@ Namespace ContractSelector
             lblCompanyName.AutoSize = True
             Controls.Add(lobjFields)
             AddHandler cboSymbol.SelectedIndexChanged, Sub() If Not DoNotFireAnyEvents Then ShowContract(mobjUtilityScip.GetScript(mintExchangeId, mintMarketId, Symbol, "", "", "", ""))
+            AddHandler txtScripCode.Leave, Sub() ShowScripCode()
             SetNSETabIndex()
         End Sub
 
@@ -190,7 +192,7 @@ Namespace ContractSelector
         End Sub
 
         Private Sub ShowContract(ByVal pobjScript As IScript)
-            Dim lobjContract As ContractBase = TryCast(pobjScript, ContractBase)
+            Dim lobjContract As SecurityBase = TryCast(pobjScript, SecurityBase)
             If lobjContract Is Nothing Then Return
             mlngCurrentToken = lobjContract.Token
             cboSymbol.Text = lobjContract.Symbol
@@ -198,6 +200,17 @@ Namespace ContractSelector
             txtScripCode.Text = CStr(lobjContract.Token)
             lblCompanyName.Text = If(lobjContract.CompanyName, lobjContract.Name)
         End Sub
+
+        ''' <summary>The ZALVITRO scrip code typed in its box shows its contract, as a symbol picked does.</summary>
+        Private Sub ShowScripCode()
+            If Not DoNotFireAnyEvents Then ShowContract(mobjUtilityScip.GetSecurityWithZalvitroScripCode(ScripCode))
+        End Sub
+
+        ''' <summary>Enter in the scrip code box shows its contract before the screen takes the key.</summary>
+        Protected Overrides Function ProcessCmdKey(ByRef msg As Message, ByVal keyData As Keys) As Boolean
+            If keyData = Keys.Enter AndAlso msg.HWnd = txtScripCode.Handle Then ShowScripCode()
+            Return MyBase.ProcessCmdKey(msg, keyData)
+        End Function
 
         Public Property Symbol() As String
             Get

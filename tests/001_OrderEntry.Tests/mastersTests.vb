@@ -56,6 +56,47 @@ Public Class mastersTests
         Assert.Equal("500", lobjWatch.ctlMarketWatch.GetCellData(0, 0))
     End Sub
 
+    ' In the ZALVITRO layout of the bar's equity selector the scrip code box comes first: ACME's
+    ' code (500) typed there, then Enter, finds the scrip in the downloaded masters and fills the
+    ' selector as a pick from its symbol list does, and the bar adds the scrip to the watch.
+    <Fact>
+    Public Sub AZalvitroScripCodeTypedInTheScripBarAddsItsScrip()
+        Dim lobjWatch As frmMultiLegMW_1 = Nothing
+        Dim lobjWait As New ProgramRun.Wait()
+        Dim lobjMessages As New List(Of String)
+        Dim lintStep As Integer = 0
+        modMDI.gfrmScripAdd = Nothing
+        Using New ProgramRun.StandInSetup(True)
+            ProgramRun.LogIn("DEMO", "demo123", False,
+                Function(main, texts)
+                    Dim lobjBox As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.Modal)
+                    If lobjBox IsNot Nothing AndAlso lintStep < 2 Then
+                        lobjMessages.Add(String.Join(" ", ProgramRun.Texts(lobjBox)))
+                        ProgramRun.Buttons(lobjBox).First().PerformClick()
+                    ElseIf lintStep = 0 Then
+                        lobjWatch = mw2Tests.OpenWatch(main, mwTests.MakeWatch("Equity", False))
+                        GetType(frmMultiLegMW_1).GetMethod("frmMultileg_KeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(lobjWatch, {lobjWatch, New KeyEventArgs(Keys.F4)})
+                        Dim lobjRow As ScriptAddControl = modMDI.gfrmScripAdd.ctlScriptAdd.Controls.OfType(Of ScriptAddControl)().First()
+                        lobjRow.cboExchange.Text = Constants.General.EX_ZALVITRO
+                        lobjRow.cboMarket.Text = Constants.General.MKT_EQUITY
+                        Dim lobjCode As TextBox = lobjRow.ctlEQContractSelector.Controls(0).Controls.OfType(Of TextBox)().First()
+                        lobjCode.Text = "500"
+                        main.BeginInvoke(New MethodInvoker(Sub() lobjCode.PreProcessMessage(Message.Create(lobjCode.Handle, &H100, New IntPtr(Keys.Enter), IntPtr.Zero))))
+                        lintStep = 1
+                    ElseIf lintStep = 1 Then
+                        If lobjMessages.Count = 0 AndAlso (lobjWatch.ctlMarketWatch.MaxRow = 0 OrElse lobjWatch.ctlMarketWatch.GetCellData(0, 0) = "") Then Return lobjWait.Over("the scrip's row in the watch")
+                        lintStep = 2
+                    Else
+                        Return mwTests.CloseWatch(main, lobjWatch) OrElse lobjWait.Over("the watch to close")
+                    End If
+                    Return False
+                End Function)
+        End Using
+        lobjWait.Check()
+        Assert.Empty(lobjMessages)
+        Assert.Equal("500", lobjWatch.ctlMarketWatch.GetCellData(0, 0))
+    End Sub
+
     ' A download from an FTP server that doesn't answer leaves the masters beside the program as
     ' they were, and the program reads them: the archive's scrips are not there.
     <Fact>

@@ -22,7 +22,7 @@ Public Class mw2Tests
     End Function
 
     ' The watch opens as the watch list opens it, in the main window.
-    Private Shared Function OpenWatch(ByVal pobjMain As frmMDI, ByVal pintId As Integer) As frmMultiLegMW_1
+    Friend Shared Function OpenWatch(ByVal pobjMain As frmMDI, ByVal pintId As Integer) As frmMultiLegMW_1
         Dim lobjWatch As New frmMultiLegMW_1() With {.MarketWatchId = pintId, .Text = "Futures", .MdiParent = pobjMain}
         lobjWatch.Show()
         lobjWatch.LoadMultiLegMW(pintId)

@@ -137,7 +137,7 @@ Partial Public Class frmMultiLegMW_1
     ''' fields (exchange, market, token) or a single ZALVITRO scrip code. If any line cannot be matched,
     ''' a message is shown and none of the file's contracts are added.
     ''' </summary>
-    Private Sub miAddFromFile(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub miAddFromFile(ByVal sender As Object, ByVal e As System.EventArgs) Handles mntAddScripsFromFile.Click
         Dim lobjSR As System.IO.StreamReader = Nothing
         Dim lobjScripts As New Utilities.ScriptCollection
 

@@ -701,6 +701,7 @@ Partial Public Class frmMultiLegMW_1
             ' attached. Each Load adds another subscription.
             AddHandler HeaderDisplay, AddressOf HeaderDisplayHandler
             AddHandler ctlMarketWatch.RowMoved, AddressOf ctlMarketWatch_RowMoved
+            AddHandler mntClose.Click, Sub() CloseWindow()
 
         Catch ex As Exception
             CommonDialog.MyMessage.Show("BOLT style MW can't be shown properly. Please contact Systems Administrator for assistance. " & ex.Message, gstrSENDERID, Me.Text, CommonDialog.CustomDialogIcons.Warning)

@@ -471,7 +471,7 @@ Partial Public Class frmMultiLegMW_1
       End Try
    End Sub
 
-   Private Sub CMBuyOrderDelegate(ByVal e As Object, ByVal m As EventArgs)
+   Private Sub CMBuyOrderDelegate(ByVal e As Object, ByVal m As EventArgs) Handles MarketWatchMenuBuy.Click
       gfrmMDI.CMBuyOrder(Nothing)
    End Sub
 
@@ -495,7 +495,7 @@ Partial Public Class frmMultiLegMW_1
       lfrmTemp.ShowMarketByPrice(New KeyEventArgs(Keys.Escape))
    End Sub
 
-   Private Sub CMSellOrderDelegate(ByVal e As Object, ByVal m As EventArgs)
+   Private Sub CMSellOrderDelegate(ByVal e As Object, ByVal m As EventArgs) Handles MarketWatchMenuSell.Click
       gfrmMDI.CMSellOrder(Nothing)
    End Sub
 

@@ -383,7 +383,7 @@ Partial Public Class frmMultiLegMW_1
             Logger.WriteLog(MSG_ERROR_OCCRRD & ex.Message)
         End Try
     End Sub
-    Public Sub DeleteScrip()
+    Public Sub DeleteScrip() Handles MarketWatchMenuDelete.Click
         Dim intCurRow As Integer
         If Not mobjCurrentlySelected.mstrDeleteRows Is Nothing AndAlso mobjCurrentlySelected.mstrDeleteRows <> BLANK_STRING Then
             DeleteMultipleScrips()

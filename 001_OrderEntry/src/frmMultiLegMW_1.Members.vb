@@ -24,7 +24,9 @@ Partial Class frmMultiLegMW_1
 
     Friend Const CloseProcessText As String = "CloseProcessText"
 
+    ''' <summary>The watch closes as its window's close closes it (Escape in the watch, the menu's Close).</summary>
     Friend Sub CloseWindow(Optional ByVal p1 As Object = Nothing)
+        Close()
     End Sub
 
     ''' <summary>The intervals of the window class's shared timers: the program's refresh interval.</summary>
@@ -806,7 +808,12 @@ Partial Class frmMultiLegMW_1
         mobjMarketWatchHelper = mMarketWatchHelper
     End Sub
 
-    Friend SFE As Object
+    ''' <summary>The exchange and market ids of their names, under the name the scrips' file reads them by.</summary>
+    Friend ReadOnly Property SFE As Utilities.UtilitiesHelper.UtilityEMS
+        Get
+            Return ExchangeMaster
+        End Get
+    End Property
 
     Friend Const SGT_EGR_VALUE As String = "SGT_EGR_VALUE"
 

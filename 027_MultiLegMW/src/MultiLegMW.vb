@@ -352,6 +352,38 @@ Public Class MultiLegMW
         If Not DisallowEventsOnControl Then RaiseEvent RowMoved(CurRow)
     End Sub
 
+    ''' <summary>Chooses the row at pintRow, in the chosen column, as a click on it does.</summary>
+    Public Sub SelectRow(ByVal pintRow As Integer)
+        OnItemClicked(pintRow, CurCol)
+    End Sub
+
+    ''' <summary>The row at pintRow is no longer chosen (when it is the chosen one, no row is).</summary>
+    Public Sub DeselectRow(ByVal pintRow As Integer)
+        If pintRow <> CurRow Then Return
+        CurRow = -1
+        RePaintRow(pintRow)
+    End Sub
+
+    ''' <summary>
+    ''' The rows chosen for one delete, their indices joined by commas; empty or Nothing, a delete
+    ''' takes the chosen row alone.
+    ''' </summary>
+    Public mstrDeleteRows As String
+
+    ''' <summary>
+    ''' Takes the row at pintRow out of the grid, the rows below moving up one; the choice stays at
+    ''' its index, which the screen chooses again after a delete.
+    ''' </summary>
+    Public Sub DeleteRow(ByVal pintRow As Integer)
+        If pintRow < 0 OrElse pintRow >= MaxRow Then Return
+        Dim lintChosen As Integer = CurRow
+        Dim lcolRows As New List(Of MWRow)(marrRows)
+        Dim lcolData As New List(Of MWData())(marrData)
+        lcolRows.RemoveAt(pintRow) : lcolData.RemoveAt(pintRow)
+        SetRows(lcolRows, lcolData)
+        CurRow = lintChosen
+    End Sub
+
     ''' <summary>Moves the row at pintFrom to pintTo, the rows between moving up or down by one.</summary>
     Public Sub OnRowShifted(ByVal pintFrom As Integer, ByVal pintTo As Integer)
         If pintFrom < 0 OrElse pintFrom >= MaxRow OrElse pintTo < 0 OrElse pintTo >= MaxRow OrElse pintFrom = pintTo Then

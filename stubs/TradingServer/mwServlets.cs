@@ -18,6 +18,8 @@ namespace TradingServer
         public readonly List<int[]> Fields = new List<int[]>();
         /// <summary>The rows: row number, then per leg exchange, market and token.</summary>
         public readonly List<string[]> Rows = new List<string[]>();
+        /// <summary>The id of each row's leg in the watch's replies (by the row's scrips and leg).</summary>
+        public readonly Dictionary<string, long> EntryIds = new Dictionary<string, long>();
     }
 
     class WatchUser
@@ -210,9 +212,18 @@ namespace TradingServer
             records.AddRange(scrips.Select(s => Touchline(s[0], s[2], s[1])));
             records.Add("||" + rows.Count);
             records.AddRange(rows.Select(row => string.Join("|", Enumerable.Range(0, (row.Length - 1) / 3)
-                .Select(l => string.Join("|", ++lastWatchEntry, row[1 + l * 3], row[2 + l * 3], row[3 + l * 3], "1", "2")))));
+                .Select(l => string.Join("|", EntryId(watch, row, l), row[1 + l * 3], row[2 + l * 3], row[3 + l * 3], "1", "2")))));
             return string.Join("~", records);
         }
+
+        // A row's leg keeps its id from one reply to the next: the grid deletes the row by it.
+        long EntryId(Watch watch, string[] row, int leg)
+        {
+            if (!watch.EntryIds.TryGetValue(EntryKey(row, leg), out long id)) watch.EntryIds[EntryKey(row, leg)] = id = ++lastWatchEntry;
+            return id;
+        }
+
+        static string EntryKey(string[] row, int leg) => string.Join("|", row.Skip(1)) + "|" + leg;
 
         // A row of scrips added from the scrip bar: the number of legs, then twelve values a leg
         // (watch id, market, exchange, token, symbol, series, instrument, expiry, strike, option
@@ -240,17 +251,21 @@ namespace TradingServer
         }
 
         // Removes the rows of the scrips whose keys (token^exchange^market, comma separated) are
-        // sent with the watch id.
+        // sent with the watch id, and the rows whose legs' ids (as the replies gave them) the
+        // multi-leg grid sends, one a leg (ServiceRowId0...).
         string DeleteWatchRows(Request r)
         {
             if (r.Session == null) return Failed + "|Not logged in";
             var user = WatchesOf(r.Session);
             List<Watch> watches;
             lock (user) watches = user.Watches.ToList();
+            var ids = r.Fields.Where(f => f.Key.StartsWith("ServiceRowId")).Select(f => f.Value.Trim()).ToList();
             int removed = 0;
-            foreach (var watch in watches.Where(w => r.Fields.Any(f => f.Value.Trim() == w.Id.ToString())))
+            foreach (var watch in watches)
                 lock (watch)
-                    removed += watch.Rows.RemoveAll(row => r.Fields.Any(f => f.Value.Split(',', '~').Any(k => k.Trim() == row[3] + "^" + row[1] + "^" + row[2])));
+                    removed += watch.Rows.RemoveAll(row => (r.Fields.Any(f => f.Value.Trim() == watch.Id.ToString())
+                        && r.Fields.Any(f => f.Value.Split(',', '~').Any(k => k.Trim() == row[3] + "^" + row[1] + "^" + row[2])))
+                        || Enumerable.Range(0, (row.Length - 1) / 3).Any(l => watch.EntryIds.TryGetValue(EntryKey(row, l), out long id) && ids.Contains(id.ToString())));
             return Ok + "|" + removed + " scrips removed";
         }
 

@@ -222,6 +222,18 @@ Public NotInheritable Class ProgramRun
                End Function
     End Function
 
+    ''' <summary>
+    ''' A key pressed in a control as the user's key arrives: its key-down message posted to the
+    ''' control's window, which the program's message loop hands on (the keys' preprocessing, then the
+    ''' window's own procedure). Mono's SendKeys needs an active window, which Xvfb without a window
+    ''' manager doesn't give.
+    ''' </summary>
+    Public Shared Sub PressKey(ByVal pobjControl As Control, ByVal penmKey As Keys)
+        Dim lobjMsg As Type = GetType(Control).Assembly.GetType("System.Windows.Forms.Msg")
+        GetType(Control).Assembly.GetType("System.Windows.Forms.XplatUI").GetMethod("PostMessage", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic, Nothing, {GetType(IntPtr), lobjMsg, GetType(IntPtr), GetType(IntPtr)}, Nothing) _
+            .Invoke(Nothing, {pobjControl.Handle, [Enum].ToObject(lobjMsg, &H100), New IntPtr(penmKey), IntPtr.Zero})
+    End Sub
+
     ''' <summary>The open window of the type, or Nothing.</summary>
     Public Shared Function Open(Of T As Form)() As T
         Return Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)

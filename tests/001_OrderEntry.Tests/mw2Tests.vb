@@ -3,8 +3,8 @@ Imports System.Windows.Forms
 Imports Xunit
 
 ''' <summary>
-''' The scrip bar of a multi-leg watch (F4) and the market by price of a watch's scrip, through
-''' the program's start against the stand-in server.
+''' The scrip bar of a multi-leg watch (F4), the market by price of a watch's scrip, and the
+''' watch's own keys and right-click menu, through the program's start against the stand-in server.
 ''' </summary>
 Public Class mw2Tests
 
@@ -136,6 +136,58 @@ Public Class mw2Tests
                 End Function)
         End Using
         Assert.Equal({"35001^2^2: 50 @ 100.00 / 50 @ 101.00", "50 @ 100.00 / 0 @ 0.00"}, lobjSeen)
+    End Sub
+
+    ' The user clicks the watch's row: the row is chosen and the grid takes the focus.
+    Private Shared Function ChooseRow(ByVal pobjMain As frmMDI) As frmMultiLegMW_1
+        Dim lobjWatch As frmMultiLegMW_1 = OpenWatch(pobjMain, mwTests.MakeWatch("Futures"))
+        lobjWatch.Activate()
+        lobjWatch.ctlMarketWatch.OnItemClicked(0, 0)
+        lobjWatch.ctlMarketWatch.Focus()
+        Return lobjWatch
+    End Function
+
+    ' The watch's keys pressed in its grid reach the watch: Delete asks, and Yes removes the
+    ' chosen row from the window and from the watch the server keeps; Escape closes the watch.
+    <Fact>
+    Public Sub DeleteAndEscapePressedInTheGridRemoveTheChosenRowAndCloseTheWatch()
+        Dim lobjWatch As frmMultiLegMW_1 = Nothing
+        Dim lstrBefore As String = Nothing
+        Dim lobjUser As New ProgramRun.User()
+        lobjUser.Add("the row chosen and Delete pressed", Function(m)
+                                                               lobjWatch = ChooseRow(m)
+                                                               lstrBefore = ServerRows(lobjWatch.MarketWatchId)
+                                                               ProgramRun.PressKey(lobjWatch.ctlMarketWatch, Keys.Delete)
+                                                               Return True
+                                                           End Function)
+        lobjUser.Add("the row gone from the window and the server", Function(m) lobjWatch.ctlMarketWatch.MaxRow = 0 AndAlso ServerRows(lobjWatch.MarketWatchId) = "0")
+        lobjUser.Add("Escape pressed", Function(m)
+                                           ProgramRun.PressKey(lobjWatch.ctlMarketWatch, Keys.Escape)
+                                           Return True
+                                       End Function)
+        lobjUser.Add("the watch closed", Function(m) lobjWatch.IsDisposed OrElse Not lobjWatch.Visible)
+        Dim lobjMessages As List(Of String) = lobjUser.Run()
+        Assert.Equal("1", lstrBefore)
+        ' The question (Mono's message box, whose text no label holds) was asked once; the close
+        ' shows the message of the watch maintenance window that it opens.
+        Assert.Equal(2, lobjMessages.Count)
+    End Sub
+
+    ' The menu's Buy on the chosen row opens order entry, where an order typed is accepted with
+    ' the server's number.
+    <Fact>
+    Public Sub TheMenusBuyOpensOrderEntryWhereATypedOrderIsAccepted()
+        Dim lobjUser As New ProgramRun.User()
+        lobjUser.Add("the menu's Buy on the chosen row", Function(m)
+                                                              Dim lobjWatch As frmMultiLegMW_1 = ChooseRow(m)
+                                                              lobjWatch.MarketWatchMenu.Show(lobjWatch.ctlMarketWatch, 10, 30)
+                                                              lobjWatch.MarketWatchMenuBuy.PerformClick()
+                                                              Return True
+                                                          End Function)
+        lobjUser.Add("the order typed", oentryTests.CashOrder("ACME", "20", "76"))
+        lobjUser.WaitForMessage(1)
+        Dim lobjMessages As List(Of String) = lobjUser.Run()
+        Assert.Contains(Constants.General.BUY & " 20 @ 76 : 1001", lobjMessages(0))
     End Sub
 
 End Class

@@ -47,7 +47,7 @@ Public Class oentryTests
     ''' Types a cash order into the row (exchange, scrip, quantity, price, order type, client) and
     ''' presses its order button.
     ''' </summary>
-    Private Shared Function CashOrder(ByVal pstrScrip As String, ByVal pstrQuantity As String, ByVal pstrPrice As String,
+    Friend Shared Function CashOrder(ByVal pstrScrip As String, ByVal pstrQuantity As String, ByVal pstrPrice As String,
                                       Optional ByVal pstrType As String = Constants.General.ORDER_TYPE_LIMIT, Optional ByVal pstrTrigger As String = "",
                                       Optional ByVal pstrDisclosed As String = "", Optional ByVal pstrClient As String = "DEMO") As Func(Of frmMDI, Boolean)
         Return Function(m)

@@ -229,6 +229,12 @@ Partial Public Class frmListTrades
     End Function
 
     Public Sub RefreshForm(ByVal pstrResult As String)
+        ' The reply comes on the request's thread; the list is filled on the window's own, as under
+        ' Mono a part of the list first made on another thread is never drawn and takes no key.
+        If InvokeRequired Then
+            BeginInvoke(New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf RefreshForm), New Object() {pstrResult})
+            Return
+        End If
         ' This is a shared setting, so it switches off the cross-thread check for every control in
         ' the process, not only this form.
         Control.CheckForIllegalCrossThreadCalls = False

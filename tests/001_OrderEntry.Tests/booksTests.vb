@@ -17,13 +17,24 @@ Public Class booksTests
         Return lobjOrder.OrderNumber
     End Function
 
-    ''' <summary>The rows of a book's list, each as its cells by column name.</summary>
+    ''' <summary>
+    ''' The rows that a book's list draws, each as its cells by column name: the list is drawn
+    ''' afresh, and each row of its virtual size is read from the item that the list makes for it
+    ''' while it draws; a row that it doesn't draw is left out.
+    ''' </summary>
     Private Shared Function Rows(ByVal pobjList As InheritedList.InheritedVirtualListfast) As List(Of Dictionary(Of String, String))
+        Dim lobjItems As New Dictionary(Of Integer, ListViewItem)
+        Dim lobjDrawn As RetrieveVirtualItemEventHandler = Sub(s, e) lobjItems(e.ItemIndex) = e.Item
+        AddHandler pobjList.RetrieveVirtualItem, lobjDrawn
+        pobjList.Invalidate(True)
+        Application.DoEvents()
+        RemoveHandler pobjList.RetrieveVirtualItem, lobjDrawn
         Dim lobjRows As New List(Of Dictionary(Of String, String))
-        For lintRow As Integer = 0 To pobjList.GetItemCountNew() - 1
+        For lintRow As Integer = 0 To pobjList.VirtualListSize - 1
+            If Not lobjItems.ContainsKey(lintRow) Then Continue For
             Dim lobjRow As New Dictionary(Of String, String)
             For lintColumn As Integer = 0 To pobjList.Columns.Count - 1
-                lobjRow(pobjList.Columns(lintColumn).Text) = pobjList.GetItemAtNew(lintRow, lintColumn)
+                lobjRow(pobjList.Columns(lintColumn).Text) = lobjItems(lintRow).SubItems(lintColumn).Text
             Next
             lobjRows.Add(lobjRow)
         Next
@@ -32,7 +43,7 @@ Public Class booksTests
 
     ''' <summary>
     ''' Logs in, sends a buy of 10 at 100 and a crossing sell of 4 at 99, opens the book and waits
-    ''' (a minute at most) until its list has the rows expected. Returns the two order numbers
+    ''' (a minute at most) until its list draws the rows expected. Returns the two order numbers
     ''' and the rows.
     ''' </summary>
     Private Shared Function OpenBook(ByVal pobjOpen As Action(Of frmMDI), ByVal pobjList As Func(Of frmMDI, InheritedList.InheritedVirtualListfast), ByVal pintRows As Integer, ByRef pstrBuy As String, ByRef pstrSell As String) As List(Of Dictionary(Of String, String))
@@ -75,7 +86,8 @@ Public Class booksTests
     End Sub
 
     ' F8, the trade book: the crossing buy and sell give one trade of 4 on each side, at the price
-    ' of the order that rested in the book (the buy at 100).
+    ' of the order that rested in the book (the buy at 100), and the list draws both rows (filled
+    ' on the request's thread, it draws none under Mono).
     <Fact>
     Public Sub ACrossingBuyAndSellShowInTheTradeBook()
         Dim lstrBuy As String = Nothing, lstrSell As String = Nothing

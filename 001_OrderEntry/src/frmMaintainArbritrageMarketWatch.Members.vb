@@ -53,7 +53,12 @@ Partial Class frmMaintainArbritrageMarketWatch
 
     Friend Const MultiLegMWF_Splitter As String = "MultiLegMWF_Splitter"
 
-    Friend muserData As Object
+    ''' <summary>The login of the session, under the name this window reads it by.</summary>
+    Friend ReadOnly Property muserData As Utilities.UtilitiesHelper.UtilityLoginDetails
+        Get
+            Return modMDI.gobjUtilityLoginDetails
+        End Get
+    End Property
 
     Friend myMessageCaption As Object
 

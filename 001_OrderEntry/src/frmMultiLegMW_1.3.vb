@@ -511,6 +511,7 @@ Partial Public Class frmMultiLegMW_1
         End Get
         Set(ByVal value As Long)
             mlngMarketWatchId = value
+            mMarketWatchId = value
         End Set
     End Property
 

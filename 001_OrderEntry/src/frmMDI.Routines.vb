@@ -255,6 +255,11 @@ Partial Public Class frmMDI
         If 큕.Globals.gfrmOrders Is Nothing OrElse 큕.Globals.gfrmOrders.IsDisposed Then 큕.Globals.gfrmOrders = New frmListOrders()
         큕.Globals.gfrmOrders.Owner = Me
         큕.Globals.gfrmOrders.OpenOrderList(e)
+        ' Shown, the book comes to the front as OpenTradeBook brings its own: the book made hidden at
+        ' the login and shown now would keep its place behind windows made after it (under Mono
+        ' without a window manager, showing a window does not raise it).
+        큕.Globals.gfrmOrders.BringToFront()
+        큕.Globals.gfrmOrders.Activate()
     End Sub
     ''' <summary>
     ''' Opens 026's option chain window over the main window, the one the index feed updates

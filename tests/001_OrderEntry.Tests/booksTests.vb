@@ -1,3 +1,5 @@
+Imports System.Reflection
+Imports System.Runtime.InteropServices
 Imports System.Windows.Forms
 Imports Xunit
 
@@ -39,6 +41,32 @@ Public Class booksTests
             lobjRows.Add(lobjRow)
         Next
         Return lobjRows
+    End Function
+
+    <DllImport("libX11")>
+    Private Shared Function XQueryTree(ByVal pptrDisplay As IntPtr, ByVal pptrWindow As IntPtr, ByRef pptrRoot As IntPtr, ByRef pptrParent As IntPtr, ByRef pptrChildren As IntPtr, ByRef pintCount As Integer) As Integer
+    End Function
+    <DllImport("libX11")>
+    Private Shared Function XFree(ByVal pptrData As IntPtr) As Integer
+    End Function
+
+    ''' <summary>
+    ''' The place of a window among the screen's windows, the lowest first (the X server's stacking
+    ''' order, asked on the program's own X connection): its X window is climbed up to the child of
+    ''' the root that holds it.
+    ''' </summary>
+    Private Shared Function StackPlace(ByVal pobjForm As Form) As Integer
+        Dim lptrDisplay As IntPtr = CType(GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUIX11").GetField("DisplayHandle", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing), IntPtr)
+        Dim lptrWindow As IntPtr = pobjForm.Handle, lptrRoot, lptrParent, lptrChildren As IntPtr, lintCount As Integer
+        Do
+            XQueryTree(lptrDisplay, lptrWindow, lptrRoot, lptrParent, lptrChildren, lintCount)
+            XFree(lptrChildren)
+            If lptrParent = lptrRoot Then Exit Do
+            lptrWindow = lptrParent
+        Loop
+        XQueryTree(lptrDisplay, lptrRoot, lptrRoot, lptrParent, lptrChildren, lintCount)
+        StackPlace = Enumerable.Range(0, lintCount).First(Function(i) Marshal.ReadIntPtr(lptrChildren, i * IntPtr.Size) = lptrWindow)
+        XFree(lptrChildren)
     End Function
 
     ''' <summary>
@@ -97,6 +125,25 @@ Public Class booksTests
         Dim lobjSell = lobjRows.Single(Function(r) r("ORD. NO") = lstrSell)
         Assert.Equal({"BUY", "4", "100.00"}, {lobjBuy("BUY/SELL"), lobjBuy("QTY"), lobjBuy("PRICE")})
         Assert.Equal({"SELL", "4", "100.00"}, {lobjSell("BUY/SELL"), lobjSell("QTY"), lobjSell("PRICE")})
+    End Sub
+
+    ' F8, then F3: the order book, made hidden at the login before the trade book, comes to the
+    ' front of the trade book opened before it (under Mono without a window manager a window shown
+    ' again keeps its place behind the windows made after it, unless it is raised).
+    <Fact>
+    Public Sub TheOrderBookOpenedAfterTheTradeBookComesToTheFront()
+        Dim lintOrders, lintTrades As Integer
+        Using New ProgramRun.StandInSetup()
+            ProgramRun.LogIn("DEMO", "demo123", False,
+                Function(pobjMain, pobjTexts)
+                    pobjMain.mntTrades_Click()
+                    pobjMain.mntOrders_Click()
+                    lintOrders = StackPlace(큕.Globals.gfrmOrders)
+                    lintTrades = StackPlace(큕.Globals.gfrmTrades)
+                    Return True
+                End Function)
+        End Using
+        Assert.True(lintOrders > lintTrades, "order book at " & lintOrders & ", trade book at " & lintTrades)
     End Sub
 
     ' The order book's status filter: with TRADED chosen (row 3 of its status table), opening the

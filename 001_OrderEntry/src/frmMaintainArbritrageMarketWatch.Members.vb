@@ -3,7 +3,8 @@
 ''' </summary>
 Partial Class frmMaintainArbritrageMarketWatch
 
-    Friend _StrMWNAME As String = String.Empty
+    ''' <summary>A character that the name's key audit (TextBox_SpecialCharCustomAudit_KeyPress) refuses.</summary>
+    Friend Const _StrMWNAME As String = "[^\p{L}\p{Nd} :/-]"
 
     Friend Const BLANK_STRING As String = ""
 
@@ -15,9 +16,15 @@ Partial Class frmMaintainArbritrageMarketWatch
         Return modMDI.GetDataFromServer(pstrServlet, pstrParameters, pstrValues, pblnSecure, pobjDelegate, pblnIsOrderBook, pstrOrderNumber)
     End Function
 
-    Friend clsutilli As Object
+    ''' <summary>The session's exchanges and markets, their names and ids.</summary>
+    Friend ReadOnly Property clsutilli As Utilities.UtilitiesHelper.UtilityEMS
+        Get
+            Return modMDI.gobjUtilityEMS
+        End Get
+    End Property
 
-    Friend connTypeLbl As Object
+    ''' <summary>Names of the controls that SetOtherControlsVisibility shows or hides with the leg count.</summary>
+    Friend Const connTypeLbl As String = "connTypeLbl"
 
     Friend Const constEXCHANGE As String = "constEXCHANGE"
 
@@ -27,15 +34,13 @@ Partial Class frmMaintainArbritrageMarketWatch
 
     Friend FORMULACODE As Object
 
-    Friend fromExchange As Object
+    ''' <summary>The name stems of a leg's exchange label and underlying box.</summary>
+    Friend Const fromExchange As String = "fromExchange"
 
-    Friend fromStrike As Object
+    Friend Const fromStrike As String = "fromStrike"
 
-    Friend Function GetOpenForm(Optional ByVal p1 As Object = Nothing) As Object
-        Return Nothing
-    End Function
-
-    Friend gstrCommaSeperator As String = String.Empty
+    ''' <summary>The separator of the legs in a watch's Field4, which CreateListViews splits on.</summary>
+    Friend Const gstrCommaSeperator As String = ","
 
     Friend isLocalDB As Boolean
 
@@ -51,7 +56,8 @@ Partial Class frmMaintainArbritrageMarketWatch
 
     Friend Const MaxUserMarketWatch As String = "MaxUserMarketWatch"
 
-    Friend Const MultiLegMWF_Splitter As String = "MultiLegMWF_Splitter"
+    ''' <summary>The separator of a leg's underlying, exchange id and market id in Field4.</summary>
+    Friend Const MultiLegMWF_Splitter As String = "^"
 
     ''' <summary>The login of the session, under the name this window reads it by.</summary>
     Friend ReadOnly Property muserData As Utilities.UtilitiesHelper.UtilityLoginDetails
@@ -60,9 +66,14 @@ Partial Class frmMaintainArbritrageMarketWatch
         End Get
     End Property
 
-    Friend myMessageCaption As Object
+    ''' <summary>The program's title, which the window's messages carry.</summary>
+    Friend ReadOnly Property myMessageCaption As String
+        Get
+            Return gstrMyTitle
+        End Get
+    End Property
 
-    Friend noOfLegLbl As Object
+    Friend Const noOfLegLbl As String = "noOfLegLbl"
 
     Friend NotInheritable Class PrincapleBackOffice
         Public Const cFailedToAdd As String = "cFailedToAdd"
@@ -83,17 +94,32 @@ Partial Class frmMaintainArbritrageMarketWatch
         End Get
     End Property
 
-    Friend toCombo As Object
+    ''' <summary>The name stems of a leg's market and exchange lists and its market label.</summary>
+    Friend Const toCombo As String = "toCombo"
 
-    Friend toExchangeCombo As Object
+    Friend Const toExchangeCombo As String = "toExchangeCombo"
 
-    Friend toMarket As Object
+    Friend Const toMarket As String = "toMarket"
 
     ''' <summary>The name of the leg count box.</summary>
     Friend Const txtNoOfLegsBase As String = "txtNoOfLegsBase"
 
-    Friend UserMarketWatchCollection As New ArrayList
+    ''' <summary>The user's market watches and how many he has made, as the login gave them (the watch list's).</summary>
+    Private ReadOnly mobjUserConfig As New frmListMarketWatch.MarketWatchConfiguration
 
-    Friend UserMarketWatchCount As Object
+    Friend ReadOnly Property UserMarketWatchCollection As ZALRORO.LocalMarketWatch.MarketWatchCollection
+        Get
+            Return mobjUserConfig.MarketWatch
+        End Get
+    End Property
+
+    Friend Property UserMarketWatchCount As Integer
+        Get
+            Return mobjUserConfig.UserDefinedMW
+        End Get
+        Set(ByVal value As Integer)
+            mobjUserConfig.UserDefinedMW = value
+        End Set
+    End Property
 
 End Class

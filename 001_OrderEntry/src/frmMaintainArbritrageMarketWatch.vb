@@ -1413,7 +1413,7 @@ Public Class frmMaintainArbritrageMarketWatch
                         .Top = chkMarkUnmarkAll.Top - chkMarkUnmarkAll.Height
                         If mpintMarketWatchId > 0 Then .Enabled = False
                         clsutilli.FillExchangeCombo(CType(cmpCmbcm, ComboBox), True)
-                        If arrLegTemp IsNot Nothing AndAlso arrLegTemp.Length - 1 >= mintCounter1 AndAlso arrLegTemp.Length > 1 Then
+                        If arrLegTemp IsNot Nothing AndAlso arrLegTemp.Length - 1 >= mintCounter1 AndAlso arrLegsDetails.Length > 1 Then
                             .Text = clsutilli.GetExchangeString(arrLegsDetails(1))
                         End If
                     End With

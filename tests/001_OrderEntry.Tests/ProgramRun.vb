@@ -151,7 +151,7 @@ Public NotInheritable Class ProgramRun
                     If lobjMain IsNot Nothing Then AddHandler lobjMain.Shown, Sub() lblnShown = True
                 End If
                 Dim lobjLogin As frmLogin = lobjForms.OfType(Of frmLogin)().FirstOrDefault(Function(f) f.Visible)
-                Dim lobjOther As Form = lobjForms.FirstOrDefault(Function(f) f.Visible AndAlso f.Modal AndAlso Not TypeOf f Is frmLogin)
+                Dim lobjOther As Form = lobjForms.LastOrDefault(Function(f) f.Visible AndAlso f.Modal AndAlso Not TypeOf f Is frmLogin AndAlso Ready(f))
                 Dim lblnLoggedIn As Boolean = lobjLogin Is Nothing AndAlso lblnPressed AndAlso lblnShown AndAlso Not pblnRefused AndAlso Not gblnMastersDownloadInprocess
                 If lobjClock.Elapsed.TotalMinutes > 3 Then
                     lstrStopped = If(Not lblnShown OrElse lobjLogin IsNot Nothing, "the login", If(pobjJob IsNot Nothing, "the job to end", "the main window to close"))
@@ -160,7 +160,7 @@ Public NotInheritable Class ProgramRun
                     If pobjJob(lobjMain, lobjTexts) Then pobjJob = Nothing
                 ElseIf lobjOther IsNot Nothing Then
                     lobjTexts.Add(String.Join(" ", Texts(lobjOther)))
-                    Buttons(lobjOther).First().PerformClick()
+                    Answer(lobjOther)
                 ElseIf lobjLogin IsNot Nothing AndAlso lobjLogin IsNot lobjPressed Then
                     lblnPressed = True : lobjPressed = lobjLogin
                     lobjLogin.txtLoginId.Text = pstrLoginId
@@ -234,6 +234,28 @@ Public NotInheritable Class ProgramRun
             .Invoke(Nothing, {pobjControl.Handle, [Enum].ToObject(lobjMsg, &H100), New IntPtr(penmKey), IntPtr.Zero})
     End Sub
 
+    ''' <summary>
+    ''' Answers a modal window as the user does: a message with its first button; the watch's
+    ''' maintenance window, which a watch's close opens, with its Cancel.
+    ''' </summary>
+    Public Shared Sub Answer(ByVal pobjBox As Form)
+        If TypeOf pobjBox Is frmMaintainArbritrageMarketWatch Then CType(pobjBox.CancelButton, Button).PerformClick() Else Buttons(pobjBox).First().PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' Whether the user answers the window now: the watch's maintenance window only once its load
+    ''' (the server's reply) has filled it or failed, as the user waits for it.
+    ''' </summary>
+    Private Shared Function Ready(ByVal pobjBox As Form) As Boolean
+        Dim lobjWindow As frmMaintainArbritrageMarketWatch = TryCast(pobjBox, frmMaintainArbritrageMarketWatch)
+        Return lobjWindow Is Nothing OrElse lobjWindow.mLoaded OrElse Not lobjWindow.cmdSave.Enabled
+    End Function
+
+    ''' <summary>The modal window that the user answers next, the topmost that is Ready, or Nothing.</summary>
+    Public Shared Function Question() As Form
+        Return Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Visible AndAlso f.Modal AndAlso Ready(f))
+    End Function
+
     ''' <summary>The open window of the type, or Nothing.</summary>
     Public Shared Function Open(Of T As Form)() As T
         Return Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
@@ -301,10 +323,10 @@ Public NotInheritable Class ProgramRun
         End Sub
 
         Private Function Tick(ByVal pobjMain As frmMDI, ByVal pobjTexts As List(Of String)) As Boolean
-            Dim lobjBox As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.Modal)
+            Dim lobjBox As Form = ProgramRun.Question()
             If lobjBox IsNot Nothing Then
                 Messages.Add(String.Join(" ", ProgramRun.Texts(lobjBox)))
-                ProgramRun.Buttons(lobjBox).First().PerformClick()
+                ProgramRun.Answer(lobjBox)
                 Return False
             End If
             Try

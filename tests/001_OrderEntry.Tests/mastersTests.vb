@@ -74,10 +74,10 @@ Public Class mastersTests
         Using New ProgramRun.StandInSetup(True)
             ProgramRun.LogIn("DEMO", "demo123", False,
                 Function(main, texts)
-                    Dim lobjBox As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.Modal)
+                    Dim lobjBox As Form = ProgramRun.Question()
                     If lobjBox IsNot Nothing AndAlso lintStep < 2 Then
                         lobjMessages.Add(String.Join(" ", ProgramRun.Texts(lobjBox)))
-                        ProgramRun.Buttons(lobjBox).First().PerformClick()
+                        ProgramRun.Answer(lobjBox)
                     ElseIf lintStep = 0 Then
                         lobjWatch = mw2Tests.OpenWatch(main, mwTests.MakeWatch("Equity", False))
                         GetType(frmMultiLegMW_1).GetMethod("frmMultileg_KeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(lobjWatch, {lobjWatch, New KeyEventArgs(Keys.F4)})

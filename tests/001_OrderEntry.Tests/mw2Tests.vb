@@ -57,7 +57,7 @@ Public Class mw2Tests
         Using New ProgramRun.StandInSetup(True)
             ProgramRun.LogIn("DEMO", "demo123", False,
                 Function(main, texts)
-                    Dim lobjQuestion As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.Modal)
+                    Dim lobjQuestion As Form = ProgramRun.Question()
                     Select Case lintStep
                         Case 0
                             lobjWatch = OpenWatch(main, mwTests.MakeWatch("Futures", False))
@@ -80,7 +80,7 @@ Public Class mw2Tests
                             If lobjQuestion Is Nothing AndAlso lobjClock.Elapsed.TotalSeconds < 60 Then Return False
                             If lobjQuestion IsNot Nothing Then
                                 lstrRefusal = String.Join(" ", ProgramRun.Texts(lobjQuestion))
-                                ProgramRun.Buttons(lobjQuestion).First().PerformClick()
+                                ProgramRun.Answer(lobjQuestion)
                             End If
                             lobjSeen.Add("rows " & lobjWatch.ctlMarketWatch.MaxRow & ", server rows " & ServerRows(lobjWatch.MarketWatchId))
                             lintStep = 4
@@ -148,7 +148,8 @@ Public Class mw2Tests
     End Function
 
     ' The watch's keys pressed in its grid reach the watch: Delete asks, and Yes removes the
-    ' chosen row from the window and from the watch the server keeps; Escape closes the watch.
+    ' chosen row from the window and from the watch the server keeps; Escape closes the watch,
+    ' whose close opens the watch maintenance window on it.
     <Fact>
     Public Sub DeleteAndEscapePressedInTheGridRemoveTheChosenRowAndCloseTheWatch()
         Dim lobjWatch As frmMultiLegMW_1 = Nothing
@@ -168,9 +169,48 @@ Public Class mw2Tests
         lobjUser.Add("the watch closed", Function(m) lobjWatch.IsDisposed OrElse Not lobjWatch.Visible)
         Dim lobjMessages As List(Of String) = lobjUser.Run()
         Assert.Equal("1", lstrBefore)
-        ' The question (Mono's message box, whose text no label holds) was asked once; the close
-        ' shows the message of the watch maintenance window that it opens.
+        ' The question (Mono's message box, whose text no label holds) was asked once; then the
+        ' maintenance window showed the watch's name, with no message over it.
         Assert.Equal(2, lobjMessages.Count)
+        Assert.Contains("Futures", lobjMessages(1))
+    End Sub
+
+    ' A watch closed opens its maintenance window on it; a new name typed there and saved is the
+    ' name of the watch that the server keeps, whose legs stay as they were.
+    <Fact>
+    Public Sub ANameSavedInTheWatchsMaintenanceWindowIsTheServers()
+        Dim lobjWindow As frmMaintainArbritrageMarketWatch = Nothing
+        Dim lobjSaved As RecordSplitter.RecordHelper = Nothing
+        Dim lobjMessages As New List(Of String)
+        Dim lintId As Integer
+        Dim lobjWait As New ProgramRun.Wait()
+        Using New ProgramRun.StandInSetup()
+            ProgramRun.LogIn("DEMO", "demo123", False,
+                Function(main, texts)
+                    Dim lobjBox As Form = ProgramRun.Question()
+                    If lintId = 0 Then
+                        lintId = mwTests.MakeWatch("Futures")
+                        Dim lobjWatch As frmMultiLegMW_1 = OpenWatch(main, lintId)
+                        main.BeginInvoke(New MethodInvoker(AddressOf lobjWatch.Close))
+                    ElseIf lobjWindow Is Nothing AndAlso TypeOf lobjBox Is frmMaintainArbritrageMarketWatch Then
+                        lobjWindow = CType(lobjBox, frmMaintainArbritrageMarketWatch)
+                        lobjWindow.txtMWName.Text = "Spreads"
+                        main.BeginInvoke(New MethodInvoker(AddressOf lobjWindow.cmdSave.PerformClick))
+                    ElseIf lobjBox IsNot Nothing AndAlso lobjBox IsNot lobjWindow Then
+                        lobjMessages.Add(String.Join(" ", ProgramRun.Texts(lobjBox)))
+                        ProgramRun.Answer(lobjBox)
+                    ElseIf lobjWindow IsNot Nothing AndAlso Not lobjWindow.Visible Then
+                        lobjSaved = New RecordSplitter.RecordHelper(modMDI.GetDataFromServer(Constants.MarketwatchConstants.URL_LIST_ARBITRAGE_MARKET_WATCH,
+                            {"USERID", "MARKETWATCHID", "", ""}, {"DEMO", lintId.ToString(), "", ""}))
+                        Return True
+                    End If
+                    Return lobjWait.Over("the maintenance window to save and close")
+                End Function)
+        End Using
+        Assert.Contains("Market watch saved", Assert.Single(lobjMessages))
+        lobjWait.Check()
+        ' The watch's row: its name, its legs (name^exchange^market) and their number.
+        Assert.Equal({"Spreads", "^2^2", "1"}, {lobjSaved.getField(1, 2), lobjSaved.getField(1, 12), lobjSaved.getField(1, 16)})
     End Sub
 
     ' The menu's Buy on the chosen row opens order entry, where an order typed is accepted with

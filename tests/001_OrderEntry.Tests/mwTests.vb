@@ -78,8 +78,8 @@ Public Class mwTests
                                 main.BeginInvoke(New MethodInvoker(AddressOf lobjWatch.Close))
                                 lintStep = 3
                             Case 3
-                                Dim lobjQuestion As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.Modal)
-                                If lobjQuestion IsNot Nothing Then ProgramRun.Buttons(lobjQuestion).First().PerformClick()
+                                Dim lobjQuestion As Form = ProgramRun.Question()
+                                If lobjQuestion IsNot Nothing Then ProgramRun.Answer(lobjQuestion)
                                 Return lobjWatch.IsDisposed OrElse Not lobjWatch.Visible OrElse lobjWait.Over("the watch to close")
                         End Select
                     Catch ex As Exception
@@ -101,9 +101,9 @@ Public Class mwTests
     ' The watch closes as the user closes it, its question answered with its first button; True
     ' when it has closed.
     Friend Shared Function CloseWatch(ByVal pobjMain As frmMDI, ByVal pobjWatch As Form) As Boolean
-        Dim lobjQuestion As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.Modal)
+        Dim lobjQuestion As Form = ProgramRun.Question()
         If lobjQuestion IsNot Nothing Then
-            ProgramRun.Buttons(lobjQuestion).First().PerformClick()
+            ProgramRun.Answer(lobjQuestion)
         ElseIf pobjWatch.Visible AndAlso Not pobjWatch.IsDisposed AndAlso pobjWatch.Tag Is Nothing Then
             pobjWatch.Tag = "closing"
             pobjMain.BeginInvoke(New MethodInvoker(AddressOf pobjWatch.Close))

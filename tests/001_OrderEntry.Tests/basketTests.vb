@@ -14,12 +14,13 @@ Public Class basketTests
     ''' <summary>
     ''' A job as steps, each tried on the program's thread after a tick until it returns True, for a
     ''' minute at most; a message box that opens meanwhile is read into the texts given and answered
-    ''' Yes or OK.
+    ''' Yes or OK, and the watch's maintenance window that a watch's close opens is cancelled.
     ''' </summary>
     Friend Shared Function Steps(ByVal pobjWait As ProgramRun.Wait, ByVal pobjTexts As List(Of String), ByVal ParamArray pobjSteps() As Func(Of frmMDI, Boolean)) As Func(Of frmMDI, List(Of String), Boolean)
         Dim lintStep As Integer = 0
         Dim lblnBusy As Boolean
         Return Function(main, texts)
+                   If TypeOf ProgramRun.Question() Is frmMaintainArbritrageMarketWatch Then ProgramRun.Answer(ProgramRun.Question()) : Return False
                    Dim lobjModal As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.Modal AndAlso (f.GetType().Name = "MessageBoxForm" OrElse f.GetType().FullName = "CommonDialog.CustomDialogWindow"))
                    If lobjModal IsNot Nothing Then
                        ' The screens' message box is Mono's, which draws its text (kept in its field msgbox_text).

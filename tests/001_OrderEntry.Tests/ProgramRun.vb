@@ -128,8 +128,8 @@ Public NotInheritable Class ProgramRun
     ''' <summary>
     ''' Runs the program's start while a timer on its thread plays the user: the login gets the login
     ''' id and password (and a transaction password) and its login button is pressed; every other
-    ''' window that opens over it (a message, the risk disclosure) is read, all its texts, and closed
-    ''' with its first button. When the main window has shown after the login, the job (if any) is
+    ''' window that opens over it (a message, the risk disclosure) is read, all its texts, and answered
+    ''' (Answer). When the main window has shown after the login, the job (if any) is
     ''' called on each tick with the main window and the texts read so far until it returns True (the
     ''' windows that open meanwhile are the job's own), then the main window is closed; when the login
     ''' was refused, the login's exit is pressed. Returns the texts read. A run that has not ended
@@ -298,7 +298,7 @@ Public NotInheritable Class ProgramRun
 
     ''' <summary>
     ''' Plays the user one step a tick (a step returns False to be called again, for at most a
-    ''' minute); a message box that opens meanwhile is read and closed with its first button first.
+    ''' minute); a window that opens meanwhile is read and answered (Answer) first.
     ''' </summary>
     Public NotInheritable Class User
         Public ReadOnly Messages As New List(Of String)

@@ -73,8 +73,8 @@ Public Class mwTests
                             Case 2
                                 lstrAfter = lobjWatch.ctlMarketWatch.GetCellData(0, 1)
                                 If lstrAfter <> "10525" AndAlso Not lobjWait.Over("the row's last price 10525") Then Return False
-                                ' The watch closes as the user closes it, its question answered with
-                                ' its first button.
+                                ' The watch closes as the user closes it, the window that its close
+                                ' opens answered as the user answers it.
                                 main.BeginInvoke(New MethodInvoker(AddressOf lobjWatch.Close))
                                 lintStep = 3
                             Case 3
@@ -98,8 +98,8 @@ Public Class mwTests
         Assert.Equal("10525", lstrAfter)
     End Sub
 
-    ' The watch closes as the user closes it, its question answered with its first button; True
-    ' when it has closed.
+    ' The watch closes as the user closes it, the window that its close opens answered as the user
+    ' answers it; True when it has closed.
     Friend Shared Function CloseWatch(ByVal pobjMain As frmMDI, ByVal pobjWatch As Form) As Boolean
         Dim lobjQuestion As Form = ProgramRun.Question()
         If lobjQuestion IsNot Nothing Then

@@ -236,18 +236,32 @@ Partial Class frmMultiLegMW_1
 
     Friend gdblLowHigh As Double
 
-    Friend gdblMaxWatchInstruments As Double
+    ''' <summary>The most scrips a watch holds: the program's limit of a watch's tokens.</summary>
+    Friend ReadOnly Property gdblMaxWatchInstruments As Double
+        Get
+            Return MAX_MARKET_WATCH_TOKENS_PER_MW
+        End Get
+    End Property
 
     Friend Function GetDataForStocksInstance() As Object
         Return Nothing
     End Function
 
-    Friend Function GetFormatPositions(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing) As Object
-        Return Nothing
+    ''' <summary>
+    ''' The values of the scrip being added (mobjSearchedScript) as a leg of a row of the watch, in
+    ''' the order of the scrip bar's leg (GetScriptData names them): the watch, market, exchange,
+    ''' token and symbol, the contract's details (the server reads them from the token), the row
+    ''' and the leg. The watch's adds send a scrip, no blank row (pblnAddBlankRow False).
+    ''' </summary>
+    Friend Function GetFormatPositions(ByVal pintLegNo As Integer, ByVal pblnAddBlankRow As Boolean, ByVal pintRowNo As Integer) As ArrayList
+        Return New ArrayList From {MarketWatchId.ToString, mobjSearchedScript.MarketId.ToString, mobjSearchedScript.ExchangeId.ToString, mobjSearchedScript.Token.ToString, mobjSearchedScript.Symbol,
+            String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, pintRowNo.ToString, pintLegNo.ToString}
+
     End Function
 
-    Friend Function GetGUI() As Object
-        Return Nothing
+    ''' <summary>The watch's grid.</summary>
+    Friend Function GetGUI() As MultiLegMW.MultiLegMW
+        Return ctlMarketWatch
     End Function
 
     Friend Function GetHeader(Optional ByVal p1 As Object = Nothing) As Object
@@ -272,8 +286,9 @@ Partial Class frmMultiLegMW_1
         Return Nothing
     End Function
 
-    Friend Function GetScriptData(Optional ByVal p1 As Object = Nothing) As Object
-        Return Nothing
+    ''' <summary>The names of the values of the scrip at this position of those added (GetFormatPositions), as the scrip bar names a leg's.</summary>
+    Friend Function GetScriptData(ByVal pintPosition As Integer) As ArrayList
+        Return ScripAddMultiLeggedDummy.GetNamesArray(pintPosition)
     End Function
 
     ''' <summary>A request to the application server: the main window's GetDataFromServer.</summary>
@@ -806,7 +821,9 @@ Partial Class frmMultiLegMW_1
         mMarketWatchHelper = New MultiLegMW.MarketWatchHelper(pstrMessage, ctlMarketWatch)
         mMarketWatchHelper.GetDataFromServer = gobjGetDataForStocks
         mobjMarketWatchHelper = mMarketWatchHelper
+        mobjOptionMWHelper = mMarketWatchHelper
     End Sub
+
 
     ''' <summary>The exchange and market ids of their names, under the name the scrips' file reads them by.</summary>
     Friend ReadOnly Property SFE As Utilities.UtilitiesHelper.UtilityEMS

@@ -61,6 +61,8 @@ namespace TradingServer
             // The scrip bar names its servlet itself, with a capital letter.
             servlets[MarketwatchConstants.URL_ADD_ARBITRAGE_MARKET_WATCH_TOKENS] = servlets["/AddArbitrageMarketWatchTokens"] = AddWatchRow;
             servlets[MarketwatchConstants.URL_DELETE_ARBITRAGE_MARKET_WATCH_TOKENS] = DeleteWatchRows;
+            // The watch's add of several scrips at once names its servlet with its own placeholder.
+            servlets["DEFAULT_61_ROW_INDICATOR"] = AddWatchScrips;
         }
 
         // A feed line as the client's message reader (SocketConnection's) takes it: the code, then
@@ -231,24 +233,41 @@ namespace TradingServer
         // follows its scrips on the feed, as after the watch's OPEN.
         string AddWatchRow(Request r)
         {
-            if (r.Session == null) return Failed + "|Not logged in";
             int.TryParse(r.At(0), out int legs);
-            if (legs < 1) return Failed + "|No scrip given";
-            var watch = FindWatch(r.Session, r.At(1));
-            if (watch == null) return Failed + "|No market watch " + r.At(1);
             var row = new List<string> { r.At(11) };
             for (int leg = 0; leg < legs; leg++)
             {
                 int at = 1 + leg * 12;
-                if (!long.TryParse(r.At(at + 3), out long token) || token <= 0) return Failed + "|No scrip given for leg " + (leg + 1);
-                row.AddRange(new[] { ExchangeId(r.At(at + 2)), r.At(at + 1), token.ToString() });
+                row.AddRange(new[] { ExchangeId(r.At(at + 2)), r.At(at + 1), r.At(at + 3) });
             }
+            return AddWatchRows(r, r.At(1), legs < 1 ? new string[0][] : new[] { row.ToArray() });
+        }
+
+        // Scrips added to a watch at once (from a file, the search): twelve values a scrip, as a leg
+        // of the scrip bar's row, then four closing pairs, the first the number of scrips. Each
+        // scrip becomes a row of one leg.
+        string AddWatchScrips(Request r)
+        {
+            int.TryParse(r.At(r.Fields.Count - 4), out int count);
+            return AddWatchRows(r, r.At(0), Enumerable.Range(0, Math.Min(count, r.Fields.Count / 12))
+                .Select(i => new[] { r.At(i * 12 + 10), ExchangeId(r.At(i * 12 + 2)), r.At(i * 12 + 1), r.At(i * 12 + 3) }).ToList());
+        }
+
+        string AddWatchRows(Request r, string watchId, IList<string[]> rows)
+        {
+            if (r.Session == null) return Failed + "|Not logged in";
+            if (rows.Count == 0) return Failed + "|No scrip given";
+            var watch = FindWatch(r.Session, watchId);
+            if (watch == null) return Failed + "|No market watch " + watchId;
+            foreach (var row in rows)
+                for (int leg = 0; leg < (row.Length - 1) / 3; leg++)
+                    if (!long.TryParse(row[3 + leg * 3], out long token) || token <= 0) return Failed + "|No scrip given for leg " + (leg + 1);
             lock (watch)
             {
-                if (watch.Rows.Any(w => w.Skip(1).SequenceEqual(row.Skip(1)))) return Failed + "|The scrip is already in the market watch";
-                watch.Rows.Add(row.ToArray());
-                Subscribe(r.Session, Enumerable.Range(0, legs).Select(l => Scrip(row[3 + l * 3] + "^" + row[1 + l * 3] + "^" + row[2 + l * 3])));
-                return WatchReply(r.Session, watch, new[] { row.ToArray() });
+                if (rows.Any(row => watch.Rows.Any(w => w.Skip(1).SequenceEqual(row.Skip(1))))) return Failed + "|The scrip is already in the market watch";
+                watch.Rows.AddRange(rows);
+                Subscribe(r.Session, rows.SelectMany(row => Enumerable.Range(0, (row.Length - 1) / 3).Select(l => Scrip(row[3 + l * 3] + "^" + row[1 + l * 3] + "^" + row[2 + l * 3]))));
+                return WatchReply(r.Session, watch, rows);
             }
         }
 

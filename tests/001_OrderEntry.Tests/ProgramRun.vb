@@ -236,11 +236,19 @@ Public NotInheritable Class ProgramRun
 
     ''' <summary>
     ''' Answers a modal window as the user does: a message with its first button; the watch's
-    ''' maintenance window, which a watch's close opens, with its Cancel.
+    ''' maintenance window, which a watch's close opens, with its Cancel; a file dialog with its Open,
+    ''' on the file that it offers.
     ''' </summary>
     Public Shared Sub Answer(ByVal pobjBox As Form)
-        If TypeOf pobjBox Is frmMaintainArbritrageMarketWatch Then CType(pobjBox.CancelButton, Button).PerformClick() Else Buttons(pobjBox).First().PerformClick()
+        If TypeOf pobjBox Is frmMaintainArbritrageMarketWatch Then
+            CType(pobjBox.CancelButton, Button).PerformClick()
+        ElseIf pobjBox.GetType().DeclaringType Is GetType(System.Windows.Forms.CommonDialog) Then
+            CType(pobjBox.AcceptButton, Button).PerformClick()
+        Else
+            Buttons(pobjBox).First().PerformClick()
+        End If
     End Sub
+
 
     ''' <summary>
     ''' Whether the user answers the window now: the watch's maintenance window only once its load

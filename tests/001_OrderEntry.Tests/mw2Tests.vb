@@ -230,4 +230,47 @@ Public Class mw2Tests
         Assert.Contains(Constants.General.BUY & " 20 @ 76 : 1001", lobjMessages(0))
     End Sub
 
+    ' The menu's add from a file, the user's file (the dialog offers the watch's setting of it) of
+    ' two NSE equity scrips of the masters (exchange, market, token a line), adds both as rows of
+    ' the watch on the server and in the window, and a row follows the next trade of its scrip; a
+    ' file with a line that the masters don't hold shows the routine's not-found message and adds
+    ' nothing.
+    <Fact>
+    Public Sub TheMenusAddFromAFileAddsTheFilesScripsOfTheMastersToTheWatch()
+        Dim lobjWatch As frmMultiLegMW_1 = Nothing
+        Dim lobjSeen As New List(Of String)
+        Dim lobjUser As New ProgramRun.User(True)
+        My.Settings.MWAddScripts_File_Path = IO.Path.GetTempFileName()
+        Dim lobjAddFromFile As Func(Of String, Func(Of frmMDI, Boolean)) =
+            Function(pstrLines) Function(m)
+                                    IO.File.WriteAllText(My.Settings.MWAddScripts_File_Path, pstrLines)
+                                    m.BeginInvoke(New MethodInvoker(AddressOf lobjWatch.mntAddScripsFromFile.PerformClick))
+                                    Return True
+                                End Function
+        lobjUser.Add("the watch", Function(m)
+                                      lobjWatch = OpenWatch(m, mwTests.MakeWatch("Equity", False))
+                                      Return True
+                                  End Function)
+        lobjUser.Add("the menu's add from a file", lobjAddFromFile("NSE,EQUITY,501" & vbCrLf & "NSE,EQUITY,502" & vbCrLf))
+        lobjUser.Add("the rows of the file's scrips", Function(m) lobjWatch.ctlMarketWatch.MaxRow = 2)
+        lobjUser.Add("a trade of ACORN", Function(m)
+                                             lobjSeen.Add(lobjWatch.ctlMarketWatch.GetCellData(0, 0) & " " & lobjWatch.ctlMarketWatch.GetCellData(1, 0) & ", server rows " & ServerRows(lobjWatch.MarketWatchId))
+                                             mwTests.Trade("501", "42.50", Constants.General.MKT_EQUITY_VALUE)
+                                             Return True
+                                         End Function)
+        lobjUser.Add("ACORN's last price", Function(m) lobjWatch.ctlMarketWatch.GetCellData(0, 1) = "4250")
+        lobjUser.Add("a file with a scrip the masters don't hold", lobjAddFromFile("NSE,EQUITY,999" & vbCrLf))
+        lobjUser.WaitForMessage(3)
+        lobjUser.Add("the watch as it was", Function(m)
+                                                lobjSeen.Add("rows " & lobjWatch.ctlMarketWatch.MaxRow & ", server rows " & ServerRows(lobjWatch.MarketWatchId))
+                                                Return True
+                                            End Function)
+        Dim lobjMessages As List(Of String) = lobjUser.Run()
+        IO.File.Delete(My.Settings.MWAddScripts_File_Path)
+        Assert.Equal({"501 502, server rows 2", "rows 2, server rows 2"}, lobjSeen)
+        ' The two file dialogs, then the message.
+        Assert.Equal(3, lobjMessages.Count)
+        Assert.Contains(frmMultiLegMW_1.Language.SearchConstants.CONTRACT_NOT_FOUND, lobjMessages(2))
+    End Sub
+
 End Class

@@ -828,8 +828,8 @@ Public Class frmMaintainArbritrageMarketWatch
                 End If
             Else
                 ' Field 4 equal to "1" marks a default field for a new watch. Such fields go to
-                ' the top checked and are also recorded in objHash, so GetSelectedFields treats
-                ' them as already present.
+                ' the top checked and are also recorded in objHash, numbered in the order they
+                ' come, so GetSelectedFields treats them as already present.
                 If objRecordHelper.getField(pintRecordPointer, 4) = "1" Then
                     Dim lobjItem As New ListViewItem
                     lobjItem.Text = strNoOfLegs
@@ -839,7 +839,7 @@ Public Class frmMaintainArbritrageMarketWatch
                     objLvw.Items(intCheckedPosition).Checked = True
                     intCheckedPosition = intCheckedPosition + 1
                     If Not objHash.ContainsKey(strLegNo & cstrKeySeparator & strFieldId) Then
-                        objHash.Add(strLegNo & cstrKeySeparator & strFieldId, New bz(strFieldId, strLegNo, strFieldName))
+                        objHash.Add(strLegNo & cstrKeySeparator & strFieldId, New bz(strFieldId, strLegNo, strFieldName) With {.intPosition = CStr(objHash.Count + 1)})
                     End If
                 Else
                     objLvw.Items.Add(EMPTY_STRING)

@@ -426,8 +426,9 @@ Public Class frmListMarketWatch
                 Exit Sub
             Else
                 ' MarketWatchId and ISFixedMW are set before Show, so they are in place when the
-                ' new form's Load runs. LoadMultiLegMW runs only after Show.
-                Dim frmNewMultiLeg As New frmMultiLegMW
+                ' new form's Load runs. LoadMultiLegMW runs only after Show. The watch opens in the
+                ' multi-leg watch whose grid the broadcast handler feeds, as the login opens one.
+                Dim frmNewMultiLeg As New frmMultiLegMW_1
                 frmNewMultiLeg.MdiParent = frmMain
                 frmNewMultiLeg.MarketWatchId = pintNewMarketwatchId
                 frmNewMultiLeg.FormBorderStyle = FormBorderStyle.None

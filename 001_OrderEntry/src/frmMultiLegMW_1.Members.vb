@@ -256,7 +256,6 @@ Partial Class frmMultiLegMW_1
     Friend Function GetFormatPositions(ByVal pintLegNo As Integer, ByVal pblnAddBlankRow As Boolean, ByVal pintRowNo As Integer) As ArrayList
         Return New ArrayList From {MarketWatchId.ToString, mobjSearchedScript.MarketId.ToString, mobjSearchedScript.ExchangeId.ToString, mobjSearchedScript.Token.ToString, mobjSearchedScript.Symbol,
             String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, pintRowNo.ToString, pintLegNo.ToString}
-
     End Function
 
     ''' <summary>The watch's grid.</summary>
@@ -823,7 +822,6 @@ Partial Class frmMultiLegMW_1
         mobjMarketWatchHelper = mMarketWatchHelper
         mobjOptionMWHelper = mMarketWatchHelper
     End Sub
-
 
     ''' <summary>The exchange and market ids of their names, under the name the scrips' file reads them by.</summary>
     Friend ReadOnly Property SFE As Utilities.UtilitiesHelper.UtilityEMS

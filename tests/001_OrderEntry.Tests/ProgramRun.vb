@@ -249,7 +249,6 @@ Public NotInheritable Class ProgramRun
         End If
     End Sub
 
-
     ''' <summary>
     ''' Whether the user answers the window now: the watch's maintenance window only once its load
     ''' (the server's reply) has filled it or failed, as the user waits for it.

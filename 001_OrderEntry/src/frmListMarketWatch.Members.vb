@@ -110,8 +110,9 @@ Partial Class frmListMarketWatch
 
     Friend Const NEWS As String = "NEWS"
 
-    Friend Function OpenForm(Optional ByVal p1 As Object = Nothing) As Object
-        Return Nothing
+    ''' <summary>The open window of the type, as the program finds it (Settings.GetOpenForm).</summary>
+    Friend Function OpenForm(ByVal pobjType As Type) As Form
+        Return GetOpenForm(pobjType)
     End Function
 
     Friend NotInheritable Class ProjectConstants
@@ -170,19 +171,12 @@ Partial Class frmListMarketWatch
         Public Const MSG_WINDOW_EXCEEDED As String = "MSG_WINDOW_EXCEEDED"
     End Class
 
-    Friend Shared Function SendRequest(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing, Optional ByVal p4 As Object = Nothing, Optional ByVal p5 As Object = Nothing, Optional ByVal p6 As Object = Nothing, Optional ByVal p7 As Object = Nothing) As Object
-        Return Nothing
-    End Function
-
     Friend Sub SetToTopLeft(Optional ByVal p1 As Object = Nothing)
     End Sub
 
     Friend NotInheritable Class ShowButtons
         Public Const ImportMarketWatch As String = "ImportMarketWatch"
     End Class
-
-    Friend Sub ShowMessage(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing, Optional ByVal p3 As Object = Nothing, Optional ByVal p4 As Object = Nothing, Optional ByVal p5 As Object = Nothing)
-    End Sub
 
     Friend Sub TabCodeFromWidth(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
     End Sub

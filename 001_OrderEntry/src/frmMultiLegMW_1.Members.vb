@@ -743,6 +743,14 @@ Partial Class frmMultiLegMW_1
     Friend Sub RefreshMarketWatch(Optional ByVal p1 As Object = Nothing)
     End Sub
 
+    ''' <summary>
+    ''' The watch loaded afresh after its maintenance window saved it from the watch list's Edit, as
+    ''' the window's own handler of that window's MarketWatchUpdated does (LoadMultiLegMW).
+    ''' </summary>
+    Public Sub RefreshMe()
+        LoadMultiLegMW(CInt(mlngMarketWatchId))
+    End Sub
+
     Friend Const ROW_SEPARATOR_FOR_MSG61 As String = "ROW_SEPARATOR_FOR_MSG61"
 
     ''' <summary>The scrips of the masters.</summary>

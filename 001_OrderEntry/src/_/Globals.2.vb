@@ -386,6 +386,8 @@ Partial Friend Module Globals
         lfrmMarketWatch.MdiParent = gobjMDI
         lfrmMarketWatch.Show()
         lfrmMarketWatch.LoadMultiLegMW(pintMarketWatchId)
+        ' The watch list finds the open watches there, as it finds those it opens itself.
+        frmListMarketWatch.goMarketWatchCol.Add(lfrmMarketWatch)
     End Sub
 
     ''' <summary>

@@ -405,9 +405,9 @@ Public Class frmListMarketWatch
         Dim count As Integer
 
         ' A window already open for this id is activated instead of opening a second. This form
-        ' closes without opening anything.
+        ' closes without opening anything. A window closed since is not open.
         For count = 0 To goMarketWatchCol.Count - 1
-            If IsNothing(goMarketWatchCol(count)) = False Then
+            If IsNothing(goMarketWatchCol(count)) = False AndAlso goMarketWatchCol(count).IsDisposed = False Then
                 If goMarketWatchCol(count).MarketWatchId = pintNewMarketwatchId Then
                     goMarketWatchCol(count).Activate()
                     Me.Close()

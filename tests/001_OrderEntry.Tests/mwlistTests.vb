@@ -58,4 +58,158 @@ Public Class mwlistTests
         Assert.Equal({"LTP", "Bid Qty", "Bid", "Ask Qty", "Ask", "Volume"}, lobjColumns)
     End Sub
 
+    ' Watches saved on the server in a login before (the next login's list reads them), the first
+    ' the user's default; their ids.
+    Private Shared Function SaveWatches(ByVal ParamArray pstrNames() As String) As List(Of Integer)
+        Dim lobjIds As New List(Of Integer)
+        ProgramRun.LogIn("DEMO", "demo123", False,
+            Function(main, texts)
+                lobjIds.AddRange(pstrNames.Select(Function(n) mwTests.MakeWatch(n, False)))
+                modMDI.GetDataFromServer(Constants.MarketwatchConstants.URL_SAVE_DEFAULT_MARKET_WATCH, {Constants.MarketwatchConstants.MARKETWATCHID, "", ""}, {lobjIds(0).ToString(), "", ""})
+                Return True
+            End Function)
+        Return lobjIds
+    End Function
+
+    ' The watch list opened as the ribbon opens it, the named watch chosen in it (Nothing: none).
+    Private Shared Function OpenList(ByVal pobjMain As frmMDI, Optional ByVal pstrWatch As String = Nothing) As frmListMarketWatch
+        ProgramRun.Menu("mntMarketWatch_Click")(pobjMain)
+        Dim lobjList As frmListMarketWatch = ProgramRun.Open(Of frmListMarketWatch)()
+        If pstrWatch IsNot Nothing Then lobjList.cmbMarketWatch.SelectedItem = lobjList.cmbMarketWatch.Items.Cast(Of Object)().First(Function(i) i.ToString() = pstrWatch)
+        Return lobjList
+    End Function
+
+    Private Shared Function Listed(ByVal pobjList As frmListMarketWatch) As String
+        Return String.Join(",", pobjList.cmbMarketWatch.Items.Cast(Of Object)())
+    End Function
+
+    ' Delete asks first: No keeps the watch; Yes removes it on the server and from the list, and,
+    ' the user's default, as the default (the server's answer to that shows before the list's own
+    ' message).
+    <Fact>
+    Public Sub DeleteAnsweredYesRemovesTheWatchOnTheServerAndFromTheListAndNoKeepsIt()
+        Dim lobjList As frmListMarketWatch = Nothing
+        Dim lobjMessages As New List(Of String)
+        Dim lobjListed As New List(Of String)
+        Dim lobjIds As List(Of Integer) = Nothing
+        Dim lobjLoaded As New List(Of String)
+        Dim lobjWait As New ProgramRun.Wait()
+        Using New ProgramRun.StandInSetup()
+            lobjIds = SaveWatches("Futures", "Spreads")
+            ProgramRun.LogIn("DEMO", "demo123", False,
+                Function(main, texts)
+                    Dim lobjBox As Form = ProgramRun.Question()
+                    Dim lobjOpened As frmMultiLegMW_1 = ProgramRun.Open(Of frmMultiLegMW_1)()
+                    If lobjOpened IsNot Nothing AndAlso lobjList Is Nothing Then
+                        ' The default watch that the login opened is closed first.
+                        mwTests.CloseWatch(main, lobjOpened)
+                    ElseIf lobjBox IsNot Nothing Then
+                        lobjMessages.Add(String.Join(" ", ProgramRun.Texts(lobjBox)))
+                        ' The first question answered No (its first button), the second Yes.
+                        If lobjMessages.Count = 2 Then
+                            ProgramRun.Buttons(lobjBox).First(Function(b) b.Text = "&Yes").PerformClick()
+                        Else
+                            ProgramRun.Answer(lobjBox)
+                        End If
+                    ElseIf lobjList Is Nothing OrElse lobjMessages.Count = 1 AndAlso lobjListed.Count = 0 Then
+                        If lobjList IsNot Nothing Then lobjListed.Add(Listed(lobjList))
+                        lobjList = OpenList(main, If(lobjList Is Nothing, "Spreads", "Futures"))
+                        main.BeginInvoke(New MethodInvoker(AddressOf lobjList.cmdDelete.PerformClick))
+                    ElseIf lobjMessages.Count = 4 Then
+                        lobjListed.Add(Listed(lobjList))
+                        lobjLoaded.AddRange(lobjIds.Select(Function(i) ProgramRun.Post(Constants.MarketwatchConstants.URL_LIST_ARBITRAGE_MARKET_WATCH, "USERID", "DEMO", "MARKETWATCHID", i.ToString()).Split("|"c)(0)))
+                        Return True
+                    End If
+                    Return lobjWait.Over("the deletes, the messages: " & String.Join(" / ", lobjMessages))
+                End Function)
+        End Using
+        lobjWait.Check()
+        Assert.Equal({"Futures,Spreads", "Spreads"}, lobjListed)
+        Assert.Contains("Default market watch saved", lobjMessages(2))
+        Assert.Contains(frmListMarketWatch.ProjectConstants.MARKETWATCH_SUCCESSFULLY_DELETED, lobjMessages(3))
+        ' The server's answer to a load of each: Futures is gone, Spreads stays.
+        Assert.Equal({"1", "0"}, lobjLoaded)
+    End Sub
+
+    ' Set Default ticked on a watch and saved shows the server's answer, and the next login opens
+    ' that watch.
+    <Fact>
+    Public Sub AWatchSavedAsTheDefaultIsTheOneTheNextLoginOpens()
+        Dim lobjWatch As frmMultiLegMW_1 = Nothing
+        Dim lobjMessages As New List(Of String)
+        Dim lobjOpened As New List(Of String)
+        Dim lobjWait As New ProgramRun.Wait()
+        Using New ProgramRun.StandInSetup()
+            SaveWatches("Futures", "Spreads")
+            ProgramRun.LogIn("DEMO", "demo123", False,
+                Function(main, texts)
+                    Dim lobjBox As Form = ProgramRun.Question()
+                    If lobjWatch Is Nothing Then lobjWatch = ProgramRun.Open(Of frmMultiLegMW_1)()
+                    If lobjMessages.Count = 1 Then
+                        ' The watch that the login opened is closed, as the user ends.
+                        Return mwTests.CloseWatch(main, lobjWatch) OrElse lobjWait.Over("the watch to close")
+                    ElseIf lobjBox IsNot Nothing Then
+                        lobjMessages.Add(String.Join(" ", ProgramRun.Texts(lobjBox)))
+                        ProgramRun.Answer(lobjBox)
+                    ElseIf ProgramRun.Open(Of frmListMarketWatch)() Is Nothing Then
+                        Dim lobjList As frmListMarketWatch = OpenList(main, "Spreads")
+                        lobjList.chkSetDefault.Checked = True
+                        main.BeginInvoke(New MethodInvoker(AddressOf lobjList.btnSaveDefaultMW.PerformClick))
+                    End If
+                    Return lobjWait.Over("the default's message")
+                End Function)
+            ProgramRun.LogIn("DEMO", "demo123", False,
+                Function(main, texts)
+                    Dim lobjWatches As List(Of frmMultiLegMW_1) = Application.OpenForms.OfType(Of frmMultiLegMW_1)().ToList()
+                    If lobjOpened.Count = 0 Then lobjOpened = lobjWatches.Select(Function(w) w.Text).ToList()
+                    Return lobjWatches.All(Function(w) mwTests.CloseWatch(main, w)) AndAlso lobjOpened.Count > 0 OrElse lobjWait.Over("the login's watch")
+                End Function)
+        End Using
+        lobjWait.Check()
+        Assert.Contains("Default market watch saved", Assert.Single(lobjMessages))
+        Assert.Equal("Spreads", Assert.Single(lobjOpened))
+    End Sub
+
+    ' Edit opens the maintenance window on the chosen watch; a new name and one more field saved
+    ' there are the list's name of it, and its open window (the one the login opened) shows the
+    ' new column.
+    <Fact>
+    Public Sub AnEditedWatchIsListedUnderItsNewNameAndItsOpenWindowShowsTheNewColumn()
+        Dim lobjWindow As frmMaintainArbritrageMarketWatch = Nothing
+        Dim lobjWatch As frmMultiLegMW_1 = Nothing
+        Dim lobjMessages As New List(Of String)
+        Dim lstrListed As String = Nothing
+        Dim lobjColumns As List(Of String) = Nothing
+        Dim lobjWait As New ProgramRun.Wait()
+        Using New ProgramRun.StandInSetup()
+            SaveWatches("Futures")
+            ProgramRun.LogIn("DEMO", "demo123", False,
+                Function(main, texts)
+                    Dim lobjBox As Form = ProgramRun.Question()
+                    If lobjWatch Is Nothing Then
+                        lobjWatch = ProgramRun.Open(Of frmMultiLegMW_1)()
+                        If lobjWatch IsNot Nothing Then main.BeginInvoke(New MethodInvoker(AddressOf OpenList(main, "Futures").cmdEdit.PerformClick))
+                    ElseIf lobjWindow Is Nothing AndAlso TypeOf lobjBox Is frmMaintainArbritrageMarketWatch Then
+                        lobjWindow = CType(lobjBox, frmMaintainArbritrageMarketWatch)
+                        lobjWindow.txtMWName.Text = "Spreads"
+                        lobjWindow.plnListView.Controls.OfType(Of ListView)().Single().Items.Cast(Of ListViewItem)().Single(Function(i) i.SubItems(1).Text = "Volume").Checked = True
+                        main.BeginInvoke(New MethodInvoker(AddressOf lobjWindow.cmdSave.PerformClick))
+                    ElseIf lstrListed IsNot Nothing Then
+                        Return mwTests.CloseWatch(main, lobjWatch) OrElse lobjWait.Over("the watch to close")
+                    ElseIf lobjBox IsNot Nothing AndAlso lobjBox IsNot lobjWindow Then
+                        lobjMessages.Add(String.Join(" ", ProgramRun.Texts(lobjBox)))
+                        ProgramRun.Answer(lobjBox)
+                    ElseIf lobjWindow IsNot Nothing AndAlso Not lobjWindow.Visible Then
+                        lobjColumns = lobjWatch.ctlMarketWatch.MW_Columns_Array.Select(Function(c) c.Name).ToList()
+                        lstrListed = Listed(OpenList(main))
+                    End If
+                    Return lobjWait.Over("the edit, the messages: " & String.Join(" / ", lobjMessages))
+                End Function)
+        End Using
+        lobjWait.Check()
+        Assert.Contains("Market watch saved", Assert.Single(lobjMessages))
+        Assert.Equal("Spreads", lstrListed)
+        Assert.Contains("Volume", lobjColumns)
+    End Sub
+
 End Class

@@ -146,12 +146,16 @@ namespace TradingServer
             string.Join("|", watch.Id, session.UserId, watch.Name, "1", "0", session.UserId, "", session.UserId, "", "", "", "", watch.Field4,
                 "0", watch.Type, "N", watch.Legs, "0", "0");
 
-        // Makes or changes a watch from its name, legs and the chosen fields (field id, leg and
-        // formula id of each, numbered from 0); a new name must not be taken.
+        // Makes or changes a watch from its name, legs (one at least) and the chosen fields (field
+        // id, leg and formula id of each, numbered from 0); a new name must not be taken. A watch
+        // sent under other names (the list's import sends its file's) is read at the places where
+        // the maintenance window sends each value.
         string SaveWatch(Request r, bool edit)
         {
             if (r.Session == null) return Failed + "|Not logged in";
-            string name = r.Named(MarketWatchBean.f_Name).Trim();
+            bool named = r.Fields.Any(f => f.Key == MarketWatchBean.f_Name);
+            string Sent(string field, int at) => named ? r.Named(field) : r.At(at);
+            string name = Sent(MarketWatchBean.f_Name, 1).Trim();
             if (name.Length == 0) return Failed + "|Market watch name cannot be blank";
             var user = WatchesOf(r.Session);
             Watch watch;
@@ -161,19 +165,19 @@ namespace TradingServer
                 if (watch == null) return Failed + "|No market watch " + r.Named(MarketWatchBean.f_Id);
                 if (user.Watches.Any(w => w != watch && w.Name.Equals(name, StringComparison.OrdinalIgnoreCase)))
                     return Failed + "|Market watch " + name + " already exists";
-                int.TryParse(r.Named(MarketwatchConstants.PARAMNUMBEROFMARKETWATCHFIELDS), out int count);
+                int.TryParse(Sent(MarketwatchConstants.PARAMNUMBEROFMARKETWATCHFIELDS, 12), out int count);
                 watch.Fields.Clear();
                 for (int i = 0; i < count; i++)
                 {
-                    int.TryParse(r.Named(MarketWatchFieldBean.f_FieldId + i), out int field);
-                    int.TryParse(r.Named(MarketWatchFieldBean.f_LegId + i), out int leg);
-                    int.TryParse(r.Named(MarketWatchFieldBean.f_FMId + i), out int formula);
+                    int.TryParse(Sent(MarketWatchFieldBean.f_FieldId + i, 13 + i * 9), out int field);
+                    int.TryParse(Sent(MarketWatchFieldBean.f_LegId + i, 14 + i * 9), out int leg);
+                    int.TryParse(Sent(MarketWatchFieldBean.f_FMId + i, 15 + i * 9), out int formula);
                     if (field > 0 || formula > 0) watch.Fields.Add(new[] { field, leg, formula, watch.Fields.Count + 1 });
                 }
                 if (watch.Fields.Count == 0) return Failed + "|Please select atleast one field";
                 watch.Name = name;
-                watch.Legs = r.Named(MarketWatchBean.f_NoOfLegs).Trim().Length > 0 ? r.Named(MarketWatchBean.f_NoOfLegs).Trim() : "1";
-                watch.Field4 = r.Named(MarketWatchBean.f_Field4);
+                watch.Legs = int.TryParse(Sent(MarketWatchBean.f_NoOfLegs, 4), out int legs) && legs > 1 ? legs.ToString() : "1";
+                watch.Field4 = Sent(MarketWatchBean.f_Field4, 10);
                 if (!edit)
                 {
                     watch.Id = ++lastWatch;
@@ -230,10 +234,14 @@ namespace TradingServer
         // A row of scrips added from the scrip bar: the number of legs, then twelve values a leg
         // (watch id, market, exchange, token, symbol, series, instrument, expiry, strike, option
         // type, row number, leg). Answers the row as LoadWatch does; the session that added it
-        // follows its scrips on the feed, as after the watch's OPEN.
+        // follows its scrips on the feed, as after the watch's OPEN. The import of a watch's file
+        // sends the number of its scrips, an empty watch id, then a leg's values but the leg for
+        // each scrip, a row of one leg.
         string AddWatchRow(Request r)
         {
             int.TryParse(r.At(0), out int legs);
+            if (r.At(1).Trim().Length == 0)
+                return AddWatchRows(r, r.At(2), Enumerable.Range(0, legs).Select(i => new[] { r.At(12 + i * 11), ExchangeId(r.At(4 + i * 11)), r.At(3 + i * 11), r.At(5 + i * 11) }).ToList());
             var row = new List<string> { r.At(11) };
             for (int leg = 0; leg < legs; leg++)
             {

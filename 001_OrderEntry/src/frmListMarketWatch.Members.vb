@@ -115,8 +115,13 @@ Partial Class frmListMarketWatch
         Return GetOpenForm(pobjType)
     End Function
 
+    ''' <summary>
+    ''' The window's texts; the import's paths and names are those of the file that the watch's
+    ''' export writes (frmNewMW's ExportMarketWatch), its rows are saved as the watch's scrips are,
+    ''' and ALREADY_EXISTS is found in the server's refusal of a name that the user has.
+    ''' </summary>
     Friend NotInheritable Class ProjectConstants
-        Public Const ALREADY_EXISTS As String = "ALREADY_EXISTS"
+        Public Const ALREADY_EXISTS As String = "already exists"
         Public Const DASH As String = "DASH"
         Public Const DEFAULT_MW_CAN_NOT_UPDATED As String = "DEFAULT_MW_CAN_NOT_UPDATED"
         Public Const DO_YOU_WANT_TO_DELETE_MW As String = "DO_YOU_WANT_TO_DELETE_MW"
@@ -132,11 +137,11 @@ Partial Class frmListMarketWatch
         Public Const MARKETWATCH_NOT_SEL_MODIFY As String = "MARKETWATCH_NOT_SEL_MODIFY"
         Public Const MARKETWATCH_SUCCESSFULLY_DELETED As String = "MARKETWATCH_SUCCESSFULLY_DELETED"
         Public Const MESSAGE_NO_STOCKS_TO_DISPLAY As String = "MESSAGE_NO_STOCKS_TO_DISPLAY"
-        Public Const MWSCRIP_BUY_OR_SELL As String = "MWSCRIP_BUY_OR_SELL"
-        Public Const MW_ID As String = "MW_ID"
-        Public Const MW_IMPORT_FILTER_XML As String = "MW_IMPORT_FILTER_XML"
-        Public Const MW_NAME As String = "MW_NAME"
-        Public Const MW_NUMBER_OF_LEG As String = "MW_NUMBER_OF_LEG"
+        Public Const MWSCRIP_BUY_OR_SELL As String = "MWFFMId"
+        Public Const MW_ID As String = "MWTMWID"
+        Public Const MW_IMPORT_FILTER_XML As String = "Market watch files (*.mkt;*.xml)|*.mkt;*.xml|All files (*.*)|*.*"
+        Public Const MW_NAME As String = "MWName"
+        Public Const MW_NUMBER_OF_LEG As String = "MWNoOfLegs"
         Public Const NEW_LINE As String = vbCrLf
         Public Const NO_SCRIP_FOUND As String = "NO_SCRIP_FOUND"
         Public Const PLEASE_SELECT_MARKETWATCH_TO_DELETE As String = "PLEASE_SELECT_MARKETWATCH_TO_DELETE"
@@ -148,11 +153,11 @@ Partial Class frmListMarketWatch
         Public Const STR_OPTION_CHAIN As String = "STR_OPTION_CHAIN"
         Public Const STR_SEARCH_TYPE As String = "STR_SEARCH_TYPE"
         Public Const STR_STRIKE_PRICE_NOT_SELECTED As String = "STR_STRIKE_PRICE_NOT_SELECTED"
-        Public Shared URLFORSaveIndice As Object
-        Public Const USER_ID As String = "USER_ID"
-        Public Const XML_PATH_FOR_SELECT_MW As String = "XML_PATH_FOR_SELECT_MW"
-        Public Const XML_PATH_FOR_SELECT_MWSCRIP As String = "XML_PATH_FOR_SELECT_MWSCRIP"
-        Public Const XML_PATH_FOR_SELECT_MWSCRIPSPANID As String = "XML_PATH_FOR_SELECT_MWSCRIPSPANID"
+        Public Shared ReadOnly URLFORSaveIndice As String = Constants.MarketwatchConstants.URL_ADD_ARBITRAGE_MARKET_WATCH_TOKENS
+        Public Const USER_ID As String = "MWUSID"
+        Public Const XML_PATH_FOR_SELECT_MW As String = "/MarketWatch"
+        Public Const XML_PATH_FOR_SELECT_MWSCRIP As String = "/MarketWatch/MarketFields/MarketField"
+        Public Const XML_PATH_FOR_SELECT_MWSCRIPSPANID As String = "/MarketWatch/MarketWatchTokens/MarketWatchToken"
         Public Shared blank_ As Object
     End Class
 

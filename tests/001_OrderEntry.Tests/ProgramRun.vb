@@ -183,6 +183,7 @@ Public NotInheritable Class ProgramRun
         Next
         큕.Globals.gfrmOrders = Nothing : 큕.Globals.gfrmTrades = Nothing : 큕.Globals.gfrmNetPosition = Nothing
         큕.Globals.FirstFloatingOrder = Nothing : 큕.Globals.SecondFloatingOrder = Nothing
+        frmListMarketWatch.goMarketWatchCol.Clear()
         If 큕.Globals.gobjLoginDetails IsNot Nothing Then 큕.Globals.gobjLoginDetails.LoginDone = False
         gblnMDIClosing = False
         Try

@@ -58,4 +58,102 @@ Public Class mwlistTests
         Assert.Equal({"LTP", "Bid Qty", "Bid", "Ask Qty", "Ask", "Volume"}, lobjColumns)
     End Sub
 
+    ' A watch's file as the watch's export (frmNewMW's ExportMarketWatch) writes it: the watch (its
+    ' user, name, segment, format, legs, type, admin, fields 1 to 4, the fourth its leg as
+    ' name^exchange^market, row state, number of columns), its columns (field, leg, formula,
+    ' position, four empty fields, row state: the token and the last price) and its row of NSE's
+    ' equity scrip 501.
+    Private Shared Function ExportedWatch(ByVal pstrName As String) As String
+        Dim lstrFile As String = IO.Path.GetTempFileName()
+        Dim lobjWatch As XElement =
+            <MarketWatch>
+                <MWUSID>1001</MWUSID><MWName><%= pstrName %></MWName><MWSegmentId>1</MWSegmentId><MWFormat>0</MWFormat><MWNoOfLegs>1</MWNoOfLegs>
+                <MWType>1</MWType><MWAdmin>N</MWAdmin><MWFIELD1/><MWFIELD2/><MWFIELD3/><MWFIELD4>^2^1</MWFIELD4><MWROWSTATE/>
+                <numberofmarketwatchfields>2</numberofmarketwatchfields>
+                <MarketFields>
+                    <%= From f In {1, 3} Select <MarketField><MWFFieldId><%= f %></MWFFieldId><MWFLegId>0</MWFLegId><MWFFMId>0</MWFFMId>
+                                                    <MWFPosition><%= If(f = 1, 1, 2) %></MWFPosition><MWFFIELD1/><MWFFIELD2/><MWFFIELD3/><MWFFIELD4/><MWFROWSTATE/></MarketField> %>
+                </MarketFields>
+                <MarketWatchTokens>
+                    <MarketWatchToken><MWTMWID>1</MWTMWID><MWTSegmentId>1</MWTSegmentId><MWTEXID>2</MWTEXID><MWTToken>501</MWTToken><SCSymbol/><SCSeries/>
+                        <NCNInstrumentName/><NCNExpiryDate/><NCNStrikePrice/><NCNOptionType/><MWTRowNo>0</MWTRowNo></MarketWatchToken>
+                </MarketWatchTokens>
+            </MarketWatch>
+        lobjWatch.Save(lstrFile)
+        Return lstrFile
+    End Function
+
+    ' The watch list opened as the ribbon opens it and its Import pressed; the file is typed into
+    ' the file dialog's name box and opened, as the user picks it.
+    Private Shared Function Import(ByVal pstrFile As String) As Func(Of frmMDI, Boolean)
+        Dim lblnPressed As Boolean
+        Return Function(main)
+                   Dim lobjDialog As Form = ProgramRun.Question()
+                   If Not lblnPressed Then
+                       ProgramRun.Menu("mntMarketWatch_Click")(main)
+                       main.BeginInvoke(New MethodInvoker(AddressOf ProgramRun.Open(Of frmListMarketWatch)().btnImportMw.PerformClick))
+                       lblnPressed = True
+                   ElseIf lobjDialog IsNot Nothing AndAlso lobjDialog.GetType().DeclaringType Is GetType(System.Windows.Forms.CommonDialog) Then
+                       lobjDialog.Controls.OfType(Of ComboBox)().Single(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = pstrFile
+                       main.BeginInvoke(New MethodInvoker(AddressOf CType(lobjDialog.AcceptButton, Button).PerformClick))
+                       Return True
+                   End If
+                   Return False
+               End Function
+    End Function
+
+    ' The watch that opens with its row: its name, columns and first cell, then it is closed.
+    Private Shared Function Opened(ByVal pobjSeen As List(Of String)) As Func(Of frmMDI, Boolean)
+        Dim lobjWatch As frmMultiLegMW_1 = Nothing
+        Return Function(main)
+                   If lobjWatch IsNot Nothing Then Return mwTests.CloseWatch(main, lobjWatch)
+                   lobjWatch = ProgramRun.Open(Of frmMultiLegMW_1)()
+                   If lobjWatch Is Nothing OrElse lobjWatch.ctlMarketWatch.MaxRow <> 1 Then lobjWatch = Nothing : Return False
+                   pobjSeen.Add(lobjWatch.Text & ": " & String.Join(" ", lobjWatch.ctlMarketWatch.MW_Columns_Array.Select(Function(c) c.Name)) & ", " & lobjWatch.ctlMarketWatch.GetCellData(0, 0))
+                   Return False
+               End Function
+    End Function
+
+    ' A file as the watch's export writes it, imported from the watch list, becomes the user's watch
+    ' on the server: it opens with the file's columns and the row of its scrip, and the watch list
+    ' lists it.
+    <Fact>
+    Public Sub AnImportedWatchFileOpensAsAWatchWithItsColumnsAndRowsAndIsListed()
+        Dim lstrFile As String = ExportedWatch("Imported")
+        Dim lobjTexts As New List(Of String), lobjSeen As New List(Of String)
+        Dim lobjWait As New ProgramRun.Wait()
+        Using New ProgramRun.StandInSetup(True)
+            ProgramRun.LogIn("DEMO", "demo123", False, basketTests.Steps(lobjWait, lobjTexts, Import(lstrFile), Opened(lobjSeen),
+                Function(main)
+                    ProgramRun.Menu("mntMarketWatch_Click")(main)
+                    Dim lobjList As frmListMarketWatch = ProgramRun.Open(Of frmListMarketWatch)()
+                    lobjSeen.Add(String.Join(",", lobjList.cmbMarketWatch.Items.Cast(Of Object)()))
+                    lobjList.Close()
+                    Return True
+                End Function))
+        End Using
+        IO.File.Delete(lstrFile)
+        lobjWait.Check()
+        Assert.Equal({"Imported: Token LTP, 501", "Imported"}, lobjSeen)
+    End Sub
+
+    ' A file whose watch's name the user has already: the import asks whether to rename it, and Yes
+    ' saves and opens it under the name with a suffix. A file that isn't XML shows the import's error.
+    <Fact>
+    Public Sub AnImportedNameThatTheUserHasIsRenamedOnYesAndAFileThatIsNotXmlIsRefused()
+        Dim lstrFile As String = ExportedWatch("Equity"), lstrText As String = IO.Path.GetTempFileName()
+        IO.File.WriteAllText(lstrText, "NSE,EQUITY,501" & vbCrLf)
+        Dim lobjTexts As New List(Of String), lobjSeen As New List(Of String)
+        Dim lobjWait As New ProgramRun.Wait()
+        Using New ProgramRun.StandInSetup(True)
+            ProgramRun.LogIn("DEMO", "demo123", False, basketTests.Steps(lobjWait, lobjTexts, Import(lstrText), Function(main) lobjTexts.Count = 1,
+                Function(main) mwTests.MakeWatch("Equity", False) > 0, Import(lstrFile), Opened(lobjSeen)))
+        End Using
+        IO.File.Delete(lstrFile) : IO.File.Delete(lstrText)
+        lobjWait.Check()
+        Assert.Equal(frmListMarketWatch.ProjectConstants.ERROR_WHILE_IMPORTING_MW, lobjTexts(0))
+        Assert.Contains(frmListMarketWatch.ProjectConstants.MARKETWATCH_ALREADY_EXIST_O_RRENAME, lobjTexts(1))
+        Assert.Matches("^Equity" & frmListMarketWatch.ProjectConstants.DASH & "[0-9]+: Token LTP, 501$", lobjSeen.Single())
+    End Sub
+
 End Class

@@ -502,7 +502,8 @@ Namespace UtilitiesHelper
 
         ''' <summary>
         ''' The option contracts of a symbol: those of one shown expiry date, or, with no expiry, those
-        ''' of one stored strike price (0: any). A contract with no option type is no option.
+        ''' of one stored strike price (0: any). A contract with no option type, or XX (a future's), is no
+        ''' option, as the program's windows take it.
         ''' </summary>
         Public Function GetOptionContracts(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrSymbol As String, _
                                            ByVal pstrExpiryDate As String, ByVal plngStrikePrice As Long) As ScriptCollection
@@ -513,7 +514,7 @@ Namespace UtilitiesHelper
                 For Each lobjRow As DataRow In Query("SELECT *", lobjFields, Nothing, lobjFields.Symbol, NullIfEmpty(pstrSymbol), _
                         lobjFields.DisplayExpiryDate, NullIfEmpty(pstrExpiryDate), lobjFields.StrikePrice, If(plngStrikePrice = 0, Nothing, CObj(plngStrikePrice))).Rows
                     Dim lobjContract As ContractBase = TryCast(MakeScript(lobjRow, lobjFields, pintExchangeId, pintMarketId), ContractBase)
-                    If lobjContract IsNot Nothing AndAlso Not String.IsNullOrWhiteSpace(lobjContract.OptionType) Then lobjScripts.Add(lobjContract)
+                    If lobjContract IsNot Nothing AndAlso Not String.IsNullOrWhiteSpace(lobjContract.OptionType) AndAlso lobjContract.OptionType.Trim <> "XX" Then lobjScripts.Add(lobjContract)
                 Next
             Catch ex As Exception
                 Logger.WriteLog("UtilityScript.GetOptionContracts: " & ex.Message)

@@ -12,11 +12,11 @@ Partial Class NewTemporaryMW
 
     Friend Const MyOwnerName As String = "MyOwnerName"
 
-    Friend NotInheritable Class MyUser
-        Public Const UserId As String = "UserId"
-    End Class
-
-    ''' <summary>The user's own database, which the window opens to keep the temporary watch.</summary>
-    Private LocalDb As Finisar.SQLite.SQLiteConnection
+    ''' <summary>The session's login details.</summary>
+    Friend ReadOnly Property MyUser As Utilities.UtilitiesHelper.UtilityLoginDetails
+        Get
+            Return Utilities.UtilitiesHelper.UtilityLoginDetails.GETInstance
+        End Get
+    End Property
 
 End Class

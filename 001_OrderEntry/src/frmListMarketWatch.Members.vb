@@ -14,7 +14,8 @@ Partial Class frmListMarketWatch
         Public Const ScripName_ As String = "ScripName_"
     End Class
 
-    Friend Const cStr_NIFTY11FEB09 As String = "cStr_NIFTY11FEB09"
+    ''' <summary>The instrument that narrows the option chain's symbols: none, every symbol of the market.</summary>
+    Friend Const cStr_NIFTY11FEB09 As String = Constants.General.BLANK
 
     Friend NotInheritable Class Delimiter
         Public Const CommaSeparater As String = ","
@@ -153,7 +154,8 @@ Partial Class frmListMarketWatch
         Public Const XML_PATH_FOR_SELECT_MW As String = "XML_PATH_FOR_SELECT_MW"
         Public Const XML_PATH_FOR_SELECT_MWSCRIP As String = "XML_PATH_FOR_SELECT_MWSCRIP"
         Public Const XML_PATH_FOR_SELECT_MWSCRIPSPANID As String = "XML_PATH_FOR_SELECT_MWSCRIPSPANID"
-        Public Shared blank_ As Object
+        ''' <summary>The option chain's messages' title: blank, so the message box shows its own.</summary>
+        Public Const blank_ As String = Constants.General.BLANK
     End Class
 
     ''' <summary>The scrips of the masters.</summary>

@@ -58,4 +58,44 @@ Public Class mwlistTests
         Assert.Equal({"LTP", "Bid Qty", "Bid", "Ask Qty", "Ask", "Volume"}, lobjColumns)
     End Sub
 
+    ' The Option Chain tab: Open with no symbol chosen shows the tab's own message; the user then
+    ' chooses NSE (its derivative market comes first), ACME, which has a call and a put in the
+    ' masters, and their expiry, and Open shows a temporary watch named after the symbol and the
+    ' expiry whose rows are those two options (token^exchange^market), not the future of the same
+    ' expiry.
+    <Fact>
+    Public Sub TheOptionChainOpensATemporaryWatchOfTheSymbolsOptions()
+        Dim lobjList As frmListMarketWatch = Nothing
+        Dim lstrSeen As String = Nothing
+        Dim lobjUser As New ProgramRun.User(True)
+        Dim lobjOpen As Func(Of frmMDI, Boolean) = Function(m)
+                                                       m.BeginInvoke(New MethodInvoker(AddressOf lobjList.btnOpenOptionChainMW.PerformClick))
+                                                       Return True
+                                                   End Function
+        lobjUser.Add("the watch list's option chain", Function(m)
+                                                          ProgramRun.Menu("mntMarketWatch_Click")(m)
+                                                          lobjList = ProgramRun.Open(Of frmListMarketWatch)()
+                                                          lobjList.tbMarketwatch.SelectedTab = lobjList.tbOptionChain
+                                                          Return True
+                                                      End Function)
+        lobjUser.Add("Open with no symbol", lobjOpen)
+        lobjUser.WaitForMessage(1)
+        lobjUser.Add("NSE, ACME and its expiry", Function(m)
+                                                     lobjList.cboOExchange.SelectedItem = "NSE"
+                                                     lobjList.cboOSymbol.SelectedItem = "ACME"
+                                                     lobjList.cboOExpiry.SelectedItem = "28Jan2027"
+                                                     Return True
+                                                 End Function)
+        lobjUser.Add("Open", lobjOpen)
+        lobjUser.Add("the temporary watch", Function(m)
+                                                Dim lobjWatch As frmMultiLegMW_1 = ProgramRun.Open(Of frmMultiLegMW_1)()
+                                                If lobjWatch Is Nothing OrElse lobjWatch.ctlMarketWatch.MaxRow = 0 Then Return False
+                                                lstrSeen = lobjWatch.Text & ": " & lobjWatch.ctlMarketWatch.GetKeys(-1, -1)
+                                                Return True
+                                            End Function)
+        Dim lobjMessages As List(Of String) = lobjUser.Run()
+        Assert.Contains(frmListMarketWatch.ProjectConstants.STR_INDUSTRY_NOT_SELECTED, Assert.Single(lobjMessages))
+        Assert.Equal(frmListMarketWatch.ProjectConstants.HDR_OPTION_CHAIN & "ACME" & frmListMarketWatch.ProjectConstants.HDR_EXPIRY & "28Jan2027: 35002^2^2,35003^2^2", lstrSeen)
+    End Sub
+
 End Class

@@ -95,12 +95,14 @@ Namespace GUI
         End Sub
 
         ''' <summary>
-        ''' The key map's column map of this form for the common column name, or the default when the
-        ''' key map has none.
+        ''' The key map's column map for the common column name: of the key map that the second
+        ''' argument names (a list's or a screen's, as the callers pass it), else of this form's own;
+        ''' the second argument when the key map has none.
         ''' </summary>
         Public Function GetValue(ByVal pstrName As String, ByVal pobjDefault As Object) As Object
             If FormColumnHash Is Nothing OrElse pstrName Is Nothing OrElse Name Is Nothing Then Return pobjDefault
-            Dim lhtColumns As Hashtable = TryCast(FormColumnHash(Name.ToUpper()), Hashtable)
+            Dim lstrMap As String = If(TypeOf pobjDefault Is String AndAlso CStr(pobjDefault) <> "", CStr(pobjDefault), Name)
+            Dim lhtColumns As Hashtable = TryCast(FormColumnHash(lstrMap.ToUpper()), Hashtable)
             If lhtColumns Is Nothing OrElse Not lhtColumns.ContainsKey(pstrName.ToUpper()) Then Return pobjDefault
             Return lhtColumns(pstrName.ToUpper())
         End Function

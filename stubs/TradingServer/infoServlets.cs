@@ -12,10 +12,14 @@ namespace TradingServer
     {
         partial void AddMarketInfoServlets()
         {
-            servlets[TopGainerBean.SERVLET_NAME_LIST_TOP_GAINERS] = r => Scanner(r, q => q.Change > 0, q => -q.Change);
-            servlets[TopLoserBean.SERVLET_NAME_LIST_TOP_LOSERS] = r => Scanner(r, q => q.Change < 0, q => q.Change);
-            servlets[MarketConstants.URL_LIST_MOST_ACTIVE_BY_VOLUME] = r => Scanner(r, q => q.Quote.Volume > 0, q => -q.Quote.Volume);
-            servlets[MarketConstants.URL_LIST_MOST_ACTIVE_BY_VALUE] = r => Scanner(r, q => q.Value > 0, q => -q.Value);
+            servlets[TopGainerBean.SERVLET_NAME_LIST_TOP_GAINERS] = r => Scanner(r, TopGainerBean.f_Market, q => q.Change > 0, q => -q.Change);
+            servlets[TopLoserBean.SERVLET_NAME_LIST_TOP_LOSERS] = r => Scanner(r, TopLoserBean.f_Market, q => q.Change < 0, q => q.Change);
+            servlets[MarketConstants.URL_LIST_MOST_ACTIVE_BY_VOLUME] = r => Scanner(r, TopGainerBean.f_Market, q => q.Quote.Volume > 0, q => -q.Quote.Volume);
+            servlets[MarketConstants.URL_LIST_MOST_ACTIVE_BY_VALUE] = r => Scanner(r, TopGainerBean.f_Market, q => q.Value > 0, q => -q.Value);
+            // The watch list's predefined lists: its most active lists have their own servlets.
+            servlets[MostActiveByVolumeBean.SERVLET_NAME_LIST_MOSTACTIVE_BY_VOLUME] = r => Scanner(r, MostActiveByVolumeBean.f_Market, q => q.Quote.Volume > 0, q => -q.Quote.Volume);
+            servlets[MostActiveByValueBean.SERVLET_NAME_LIST_MOSTACTIVE_BY_VALUE] = r => Scanner(r, MostActiveByValueBean.f_Market, q => q.Value > 0, q => -q.Value);
+            servlets[UserConstants.URL_LIST_USER_STOCKS] = UserStocks;
         }
 
         class Mover
@@ -27,13 +31,15 @@ namespace TradingServer
         }
 
         // The scanners (top gainers and losers, most active by volume and value) send, in order:
-        // exchange id, segment, market, group, how many (top), and the highest and lowest last price
-        // wanted. The traded scrips of the exchange and market that pass the scanner's test are
-        // listed in its order, with their change from the day's first trade.
-        string Scanner(Request r, Func<Mover, bool> test, Func<Mover, decimal> order)
+        // exchange id, segment, market (under the name given), group, how many (top), and the
+        // highest and lowest last price wanted; the watch list's predefined lists send the exchange
+        // id and the market only. The traded scrips of the exchange and market that pass the
+        // scanner's test are listed in its order, with their market (second, where the watch list
+        // reads it) and their change from the day's first trade.
+        string Scanner(Request r, string marketField, Func<Mover, bool> test, Func<Mover, decimal> order)
         {
             if (r.Session == null) return Failed + "|Not logged in";
-            string exchange = r.At(0), marketId = r.At(2);
+            string exchange = r.At(0), marketId = r.Named(marketField);
             decimal high, low;
             bool hasHigh = decimal.TryParse(r.At(5), System.Globalization.NumberStyles.Number, System.Globalization.CultureInfo.InvariantCulture, out high) && high > 0;
             bool hasLow = decimal.TryParse(r.At(6), System.Globalization.NumberStyles.Number, System.Globalization.CultureInfo.InvariantCulture, out low) && low > 0;
@@ -41,9 +47,20 @@ namespace TradingServer
             var movers = market.Trades().Where(t => (exchange.Length == 0 || t.Exchange == exchange) && (marketId.Length == 0 || t.Market == marketId))
                 .GroupBy(t => t.Exchange + "|" + t.Token).Select(g => new Mover { Quote = market.Quote(g.First().Exchange, g.First().Token), Symbol = g.First().Symbol ?? "" })
                 .Where(m => (!hasHigh || m.Quote.Last <= high) && (!hasLow || m.Quote.Last >= low)).Where(test).OrderBy(order).Take(top);
-            return List(new[] { "SYMBOL", "EXCH", "TOKEN", "LTP", "OPEN", "HIGH", "LOW", "CHANGE", "% CHANGE", "VOLUME", "VALUE" }, "SSSNNNNNNNN",
-                movers.Select(m => new[] { m.Symbol, ExchangeName(m.Quote.Exchange), m.Quote.Token, Money(m.Quote.Last), Money(m.Quote.Open), Money(m.Quote.High), Money(m.Quote.Low),
+            return List(new[] { "SYMBOL", "MARKET", "EXCH", "TOKEN", "LTP", "OPEN", "HIGH", "LOW", "CHANGE", "% CHANGE", "VOLUME", "VALUE" }, "SSSSNNNNNNNN",
+                movers.Select(m => new[] { m.Symbol, Name(Markets, m.Quote.Market), ExchangeName(m.Quote.Exchange), m.Quote.Token, Money(m.Quote.Last), Money(m.Quote.Open), Money(m.Quote.High), Money(m.Quote.Low),
                     Money(m.Quote.Last - m.Quote.Open), Money(m.Change), m.Quote.Volume.ToString(), Money(m.Value) }));
+        }
+
+        // The stocks of an account (the watch list's My Stocks, the home page's holdings): the
+        // scrips that the user whose login id is sent (else the session's) has traded, in the
+        // scanners' first columns, with the net quantity.
+        string UserStocks(Request r)
+        {
+            if (r.Session == null) return Failed + "|Not logged in";
+            long user = UserOf(new[] { r.Named(UserBean.f_LoginId), r.Session.LoginId }.First(s => s.Trim().Length > 0));
+            return List(new[] { "SYMBOL", "MARKET", "EXCH", "TOKEN", "QTY" }, "SSSSN", market.Trades(user).GroupBy(t => t.Exchange + "|" + t.Token)
+                .Select(g => new[] { g.First().Symbol ?? "", Name(Markets, g.First().Market), ExchangeName(g.First().Exchange), g.First().Token, g.Sum(t => t.Buy ? t.Quantity : -t.Quantity).ToString() }));
         }
 
         // A market picture subscription names its scrip "token^exchange^market" (the client's

@@ -58,4 +58,64 @@ Public Class mwlistTests
         Assert.Equal({"LTP", "Bid Qty", "Bid", "Ask Qty", "Ask", "Volume"}, lobjColumns)
     End Sub
 
+    ' The predefined lists (the watch list's Predefined tab, the exchange NSE and the market Equity
+    ' chosen): the list's button asks the server and hands the scrips of the reply that the masters
+    ' hold to a temporary watch (NewTemporaryMW), and the watch list closes. The temporary watch is
+    ' not made: its template query in the user's database is a hidden text (a.fn). So the tests read
+    ' the scrips that the list hands on.
+
+    ' Top Gainers lists the scrips whose last trade is above their first; before any trade the list
+    ' is empty and the window says so with its own message, and stays open.
+    <Fact>
+    Public Sub TopGainersHandsOnTheGainingScripsAndAnEmptyListSaysSo()
+        Assert.Equal("|501", Predefined("btnTopGainers", "501", "100", "501", "110", "502", "100", "502", "90"))
+        Assert.Equal("Market Watch List " & frmListMarketWatch.ProjectConstants.MESSAGE_NO_STOCKS_TO_DISPLAY & "|open", Predefined("btnTopGainers"))
+    End Sub
+
+    ' My Stocks lists the scrips that the user has traded.
+    <Fact>
+    Public Sub MyStocksHandsOnTheUsersTradedScrips()
+        Assert.Equal("|501 502", Predefined("btnMyStocks", "501", "100", "502", "100"))
+    End Sub
+
+    ' The most active lists give the traded scrips in their own order: ACORN traded once at a high
+    ' price, the other scrip twice at a low one.
+    <Theory>
+    <InlineData("btnActiveByVol", "|502 501")>
+    <InlineData("btnActiveByVal", "|501 502")>
+    Public Sub AMostActiveListHandsOnItsScripsInItsOrder(ByVal pstrButton As String, ByVal pstrExpected As String)
+        Assert.Equal(pstrExpected, Predefined(pstrButton, "501", "1000", "502", "100", "502", "100"))
+    End Sub
+
+    ''' <summary>
+    ''' Runs the program with the masters: the trades given (token, price) are made, then the
+    ''' watch list is opened as the ribbon opens it, its predefined tab chosen with NSE and Equity,
+    ''' and the list's button clicked. Returns the messages shown, "|", and the tokens of the scrips
+    ''' that the list hands to its temporary watch once it has closed (else "open").
+    ''' </summary>
+    Private Shared Function Predefined(ByVal pstrButton As String, ByVal ParamArray parrTrades() As String) As String
+        Dim lobjUser As New ProgramRun.User(True)
+        Dim lobjList As frmListMarketWatch = Nothing
+        lobjUser.Add("the trades and the list's button", Function(main)
+                                                             For lintTrade As Integer = 0 To parrTrades.Length - 1 Step 2
+                                                                 mwTests.Trade(parrTrades(lintTrade), parrTrades(lintTrade + 1), Constants.General.MKT_EQUITY_VALUE)
+                                                             Next
+                                                             ProgramRun.Menu("mntMarketWatch_Click")(main)
+                                                             lobjList = ProgramRun.Open(Of frmListMarketWatch)()
+                                                             lobjList.tbMarketwatch.SelectedTab = lobjList.tapPredefine
+                                                             lobjList.cboExchange.SelectedIndex = lobjList.cboExchange.FindStringExact(Constants.General.EX_NSE)
+                                                             lobjList.cboMarket.SelectedIndex = lobjList.cboMarket.FindStringExact(Constants.General.MKT_EQUITY)
+                                                             main.BeginInvoke(New MethodInvoker(AddressOf CType(lobjList.tapPredefine.Controls(pstrButton), Button).PerformClick))
+                                                             Return True
+                                                         End Function)
+        Dim lstrScrips As String = Nothing
+        lobjUser.Add("the list's answer", Function(m)
+                                              If lobjUser.Messages.Count = 0 AndAlso lobjList.Visible Then Return False
+                                              Dim lobjScrips As Utilities.ScriptCollection = CType(GetType(frmListMarketWatch).GetField("objSearchListCollection", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(lobjList), Utilities.ScriptCollection)
+                                              lstrScrips = If(lobjList.Visible, "open", String.Join(" ", lobjScrips.Cast(Of Utilities.IScript)().Select(Function(s) s.Token)))
+                                              Return True
+                                          End Function)
+        Return String.Join(" / ", lobjUser.Run().Select(Function(t) t.Trim())) & "|" & lstrScrips
+    End Function
+
 End Class

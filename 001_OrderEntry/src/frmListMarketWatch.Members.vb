@@ -185,7 +185,9 @@ Partial Class frmListMarketWatch
         Public Const ImportMarketWatch As String = "ImportMarketWatch"
     End Class
 
-    Friend Sub TabCodeFromWidth(Optional ByVal p1 As Object = Nothing, Optional ByVal p2 As Object = Nothing)
+    ''' <summary>The program's font routine at the given size (Globals.ApplyFontSize).</summary>
+    Friend Sub TabCodeFromWidth(ByVal pobjControl As Control, ByVal pdecFontSize As Decimal)
+        큕.Globals.ApplyFontSize(pobjControl, pdecFontSize)
     End Sub
 
     Friend Shared Function UpdateDefaultMarketWatch() As Object

@@ -44,7 +44,7 @@ namespace CommonFrontEnd.Tests
             ChangePasswordViewModel.StaticPropertyChanged += replyBox;
             try
             {
-                RunAndWait(() =>
+                gateway.RunAndWait(() =>
                 {
                     ChangePasswordViewModel.NewPassword = newPassword;
                     ChangePasswordRequest request = new ChangePasswordRequest();

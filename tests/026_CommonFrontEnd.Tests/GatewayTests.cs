@@ -70,12 +70,17 @@ namespace CommonFrontEnd.Tests
         }
 
         /// <summary>
-        /// Runs an action on the screens' thread, then waits up to a minute for the wait handle.
+        /// Runs an action on the screens' thread, then waits up to a minute for the wait handle
+        /// (set by a handler of the reply) and for the screens' thread to end the reply's
+        /// processing (the session's password, the order books), which goes on past that handler.
         /// </summary>
-        public void RunAndWait(Action action, WaitHandle done)
+        public void RunAndWait(Action action, WaitHandle done, string what = "a reply")
         {
             Screens.BeginInvoke(DispatcherPriority.Normal, action);
-            Assert.True(done.WaitOne(60000), "no reply from the gateway in a minute");
+            Assert.True(done.WaitOne(60000), "no reply from the gateway: waited for " + what);
+            ManualResetEvent ended = new ManualResetEvent(false);
+            Screens.BeginInvoke(DispatcherPriority.Normal, new Action(() => ended.Set()));
+            Assert.True(ended.WaitOne(60000), "the screens' thread did not end the reply's processing");
         }
     }
 

@@ -20,15 +20,6 @@ namespace CommonFrontEnd.Tests
     public partial class GatewayTests
     {
         /// <summary>
-        /// Runs an action on the screens' thread and waits up to a minute for what it names.
-        /// </summary>
-        void RunAndWait(Action action, WaitHandle done, string what)
-        {
-            gateway.Screens.BeginInvoke(System.Windows.Threading.DispatcherPriority.Normal, action);
-            Assert.True(done.WaitOne(60000), "no reply from the gateway: waited for " + what);
-        }
-
-        /// <summary>
         /// The login screen's registration and logon (with the equity segment chosen) for a
         /// trader; returns the logon reply the main window gets.
         /// </summary>
@@ -38,7 +29,7 @@ namespace CommonFrontEnd.Tests
             LogonReply reply = null;
             ManualResetEvent done = new ManualResetEvent(false);
             MemoryManager.OnLogonReplyReceived = r => { reply = r; done.Set(); };
-            RunAndWait(() =>
+            gateway.RunAndWait(() =>
             {
                 SenderController.GetInstance.CheckAvailableMemory(new UserRegistration().Convert(request));
                 SenderController.GetInstance.CheckAvailableMemory(new LogOn().Convert(request));
@@ -66,7 +57,7 @@ namespace CommonFrontEnd.Tests
             ManualResetEvent done = new ManualResetEvent(false);
             MemoryManager.ChangePassordResAction = r => { changed = r; done.Set(); };
             ChangePasswordRequest request = new ChangePasswordRequest { MemberID = 310, TraderID = 4473, Password = "first123", NewPassword = "second12" };
-            RunAndWait(() => SenderController.GetInstance.CheckAvailableMemory(new ChangePassword().Convert(request)), done, "the change of password's reply");
+            gateway.RunAndWait(() => SenderController.GetInstance.CheckAvailableMemory(new ChangePassword().Convert(request)), done, "the change of password's reply");
 
             Assert.Equal(0, changed.ReplyCode);
             Assert.Equal(1, Logon(4473, "first123").ReplyCode);

@@ -37,7 +37,10 @@ namespace CommonFrontEnd.Controller
                 {
                     if (MemoryManager.ReplyQueue.Count > 0)
                     {
-                        byte[] data = MemoryManager.ReplyQueue.Dequeue();
+                        // The reader thread enqueues under the queue's lock; the dequeue takes it too.
+                        byte[] data;
+                        lock (MemoryManager.ReplyQueue)
+                            data = MemoryManager.ReplyQueue.Dequeue();
                         if (data != null)
                             MemoryManager.DecodeResponse(data);
                     }

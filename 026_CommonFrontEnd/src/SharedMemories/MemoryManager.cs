@@ -215,7 +215,8 @@ namespace CommonFrontEnd.SharedMemories
             {
                 if (msgQueue.Count > 0)
                 {
-                    Packet = msgQueue.Dequeue();
+                    lock (msgQueue)
+                        Packet = msgQueue.Dequeue();
                     if (Packet != null)
                     {
                         // Reassembly keeps state between packets, so packets are processed one at

@@ -19,4 +19,7 @@ Partial Class NewTemporaryMW
         End Get
     End Property
 
+    ''' <summary>The user's own database, which the window opens to keep the temporary watch.</summary>
+    Private LocalDb As Finisar.SQLite.SQLiteConnection
+
 End Class

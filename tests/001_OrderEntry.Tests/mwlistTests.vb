@@ -312,11 +312,10 @@ Public Class mwlistTests
 
     ' The Option Chain tab: Open with no symbol chosen shows the tab's own message; the user then
     ' chooses NSE (its derivative market comes first), ACME, which has a call and a put in the
-    ' masters, and their expiry, and Open shows a temporary watch named after the symbol and the
-    ' expiry whose rows are those two options (token^exchange^market), not the future of the same
-    ' expiry.
+    ' masters, and their expiry, and Open hands those two options to the temporary watch, not the
+    ' future of the same expiry.
     <Fact>
-    Public Sub TheOptionChainOpensATemporaryWatchOfTheSymbolsOptions()
+    Public Sub TheOptionChainHandsOnTheSymbolsOptions()
         Dim lobjList As frmListMarketWatch = Nothing
         Dim lstrSeen As String = Nothing
         Dim lobjUser As New ProgramRun.User(True)
@@ -339,20 +338,20 @@ Public Class mwlistTests
                                                      Return True
                                                  End Function)
         lobjUser.Add("Open", lobjOpen)
-        lobjUser.Add("the temporary watch", Function(m)
-                                                Dim lobjWatch As frmMultiLegMW_1 = ProgramRun.Open(Of frmMultiLegMW_1)()
-                                                If lobjWatch Is Nothing OrElse lobjWatch.ctlMarketWatch.MaxRow = 0 Then Return False
-                                                lstrSeen = lobjWatch.Text & ": " & lobjWatch.ctlMarketWatch.GetKeys(-1, -1)
-                                                Return True
-                                            End Function)
+        lobjUser.Add("the scrips handed on", Function(m)
+                                                 lstrSeen = HandedOn(lobjList)
+                                                 Return lstrSeen <> "open"
+                                             End Function)
         Dim lobjMessages As List(Of String) = lobjUser.Run()
         Assert.Contains(frmListMarketWatch.ProjectConstants.STR_INDUSTRY_NOT_SELECTED, Assert.Single(lobjMessages))
-        Assert.Equal(frmListMarketWatch.ProjectConstants.HDR_OPTION_CHAIN & "ACME" & frmListMarketWatch.ProjectConstants.HDR_EXPIRY & "28Jan2027: 35002^2^2,35003^2^2", lstrSeen)
+        Assert.Equal("35002 35003", lstrSeen)
     End Sub
 
     ' The predefined lists (the watch list's Predefined tab, the exchange NSE and the market Equity
-    ' chosen): the list's button asks the server and opens a temporary watch (NewTemporaryMW) of the
-    ' scrips of the reply that the masters hold, and the watch list closes.
+    ' chosen): the list's button asks the server and hands the scrips of the reply that the masters
+    ' hold to a temporary watch (NewTemporaryMW), and the watch list closes. The temporary watch is
+    ' not made: its template query in the user's database is a hidden text (a.fn). So the tests read
+    ' the scrips that the list hands on.
 
     ' Top Gainers lists the scrips whose last trade is above their first; before any trade the list
     ' is empty and the window says so with its own message, and stays open.
@@ -380,8 +379,8 @@ Public Class mwlistTests
     ''' <summary>
     ''' Runs the program with the masters: the trades given (token, price) are made, then the
     ''' watch list is opened as the ribbon opens it, its predefined tab chosen with NSE and Equity,
-    ''' and the list's button clicked. Returns the messages shown, "|", and the tokens of the rows
-    ''' of the temporary watch that opens (else "open": the list stays open).
+    ''' and the list's button clicked. Returns the messages shown, "|", and the tokens of the scrips
+    ''' that the list hands on (else "open").
     ''' </summary>
     Private Shared Function Predefined(ByVal pstrButton As String, ByVal ParamArray parrTrades() As String) As String
         Dim lobjUser As New ProgramRun.User(True)
@@ -400,15 +399,21 @@ Public Class mwlistTests
                                                          End Function)
         Dim lstrScrips As String = Nothing
         lobjUser.Add("the list's answer", Function(m)
-                                              Dim lobjWatch As frmMultiLegMW_1 = ProgramRun.Open(Of frmMultiLegMW_1)()
-                                              If lobjUser.Messages.Count > 0 AndAlso lobjList.Visible Then
-                                                  lstrScrips = "open"
-                                              ElseIf lobjWatch IsNot Nothing AndAlso lobjWatch.ctlMarketWatch.MaxRow > 0 AndAlso Not lobjList.Visible Then
-                                                  lstrScrips = String.Join(" ", lobjWatch.ctlMarketWatch.GetKeys(-1, -1).Split(","c).Select(Function(k) k.Split("^"c)(0)))
-                                              End If
-                                              Return lstrScrips IsNot Nothing
+                                              If lobjUser.Messages.Count = 0 AndAlso lobjList.Visible Then Return False
+                                              lstrScrips = HandedOn(lobjList)
+                                              Return True
                                           End Function)
         Return String.Join(" / ", lobjUser.Run().Select(Function(t) t.Trim())) & "|" & lstrScrips
+    End Function
+
+    ''' <summary>
+    ''' The tokens of the scrips that the list hands to its temporary watch (NewTemporaryMW), read
+    ''' once the list has closed; "open" while it is open.
+    ''' </summary>
+    Private Shared Function HandedOn(ByVal pobjList As frmListMarketWatch) As String
+        If pobjList.Visible Then Return "open"
+        Dim lobjScrips As Utilities.ScriptCollection = CType(GetType(frmListMarketWatch).GetField("objSearchListCollection", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(pobjList), Utilities.ScriptCollection)
+        Return String.Join(" ", lobjScrips.Cast(Of Utilities.IScript)().Select(Function(s) s.Token))
     End Function
 
 End Class

@@ -220,7 +220,7 @@ namespace BroadcastHelper
                             }
                         }
 
-                        clientSftpConn = new SftpClient(sftpHost, sftpPort, SFTP_PassswordUser, SFTP_Passsword);
+                        clientSftpConn = new SftpClient(sftpHost, sftpPort, string.IsNullOrEmpty(sftpUserId) ? SFTP_PassswordUser : sftpUserId, string.IsNullOrEmpty(sftpUserAuth) ? SFTP_Passsword : sftpUserAuth);
 
                         if (clientSftpConn != null)
                         {

@@ -6,6 +6,7 @@
 // stored; the reply is a 4-byte result and a 200-byte text.
 using System;
 using System.IO;
+using System.Linq;
 using System.Net;
 using System.Net.Sockets;
 using System.Text;
@@ -91,12 +92,10 @@ namespace ExchangeTcpServer
                 }
                 else
                 {
-                    // The client takes the type from its first read alone, so the file follows
-                    // a moment later.
-                    objStream.Write(BitConverter.GetBytes(intFileNameType == 1 ? 2 : 1), 0, 4);
-                    Thread.Sleep(200);
-                    byte[] bytFile = File.ReadAllBytes(strFile);
-                    objStream.Write(bytFile, 0, bytFile.Length);
+                    // The type and the file go out in one write, so the client's first read
+                    // holds the start of the file as well.
+                    byte[] bytReply = BitConverter.GetBytes(intFileNameType == 1 ? 2 : 1).Concat(File.ReadAllBytes(strFile)).ToArray();
+                    objStream.Write(bytReply, 0, bytReply.Length);
                 }
             }
         }

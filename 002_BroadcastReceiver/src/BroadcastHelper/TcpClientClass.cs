@@ -416,10 +416,10 @@ namespace BroadcastHelper
                     byte[] readDateBuff = new byte[1024];
 
 
-                    Stream.Read(readDateBuff, 0, readDateBuff.Length);
+                    int nFirstRead = Stream.Read(readDateBuff, 0, readDateBuff.Length);
                     // The first 4 bytes give the file type: 1 saves to the TDF file, 2 to the TIB
                     // file, and 0 means no data with an error text following. Bytes past offset 4
-                    // of this first read are not written to the file.
+                    // of this first read are the start of the file content.
                     int boo = BitConverter.ToInt32(readDateBuff, 0);
                     FileType = boo;
 
@@ -446,6 +446,8 @@ namespace BroadcastHelper
                         {
                             using (FileStream fs = System.IO.File.Create(savePath))
                             { 
+                                if (nFirstRead > 4)
+                                    fs.Write(readDateBuff, 4, nFirstRead - 4);
                                 // The server marks the end of the file by closing the connection;
                                 // Read returning 0 ends the loop. A stalled server with no timeout
                                 // blocks here.

@@ -224,6 +224,13 @@ public class TcpFtpServerClass
                 else if (fileNamePtDnldUpldZip == 2)
                     filePath = memberId + a.f.쪪() + traderId + a.f.쫖();
 
+                if (filePath == string.Empty)
+                {
+                    client.Client.Shutdown(SocketShutdown.Both);
+                    client.Client.Close();
+                    return;
+                }
+
                 var dataLength = 0;
                 long dataLengthTotal = 0;
                 using (var fileStrean = File.Create(filePath))

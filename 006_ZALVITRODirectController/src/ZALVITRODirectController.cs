@@ -226,10 +226,9 @@ namespace ZALVITRODirectController
 
                 Thread.Sleep(20);
             }
-            // Reaching here means mblnStopServer was set. The throw ends the thread through the
-            // unhandled-exception path, so it is logged by CurrentDomain_UnhandledException and
-            // may terminate the process.
-            throw new Exception(" Process Byte Data Thread Exiting!!!! ");
+            // Reaching here means mblnStopServer was set. The exit is logged and the thread then
+            // returns normally.
+            Global.WriteToLogFile(" Process Byte Data Thread Exiting!!!! ");
         }
 
         /// <summary>
@@ -409,14 +408,31 @@ namespace ZALVITRODirectController
         private void ReceiveCallback(IAsyncResult pobjIAsyncResult)
         {
             // mobjUDPIPEndPoint is overwritten with the sender's endpoint on every packet. An
-            // exception thrown here ends the receive chain, because the next BeginReceive is never
-            // reached.
-            byte[] lbytMessage = mobjUDPClient.EndReceive(pobjIAsyncResult, ref mobjUDPIPEndPoint);
+            // error while completing the receive is logged and the next receive is still issued.
+            byte[] lbytMessage = null;
+            try
+            {
+                lbytMessage = mobjUDPClient.EndReceive(pobjIAsyncResult, ref mobjUDPIPEndPoint);
+            }
+            catch (Exception ex)
+            {
+                Global.WriteToLogFile("Error in ReceiveCallback : " + ex.Message);
+            }
             
             // Live packets are decoded on the I/O callback thread and not through the queue. Only
             // replayed packets go through the processing thread.
-            ProcessMessage(lbytMessage);
-            mobjUDPClient.BeginReceive(new AsyncCallback(ReceiveCallback), null);
+            if (lbytMessage != null)
+            {
+                ProcessMessage(lbytMessage);
+            }
+            try
+            {
+                mobjUDPClient.BeginReceive(new AsyncCallback(ReceiveCallback), null);
+            }
+            catch (Exception ex)
+            {
+                Global.WriteToLogFile("Error in ReceiveCallback : " + ex.Message);
+            }
         }
 
         public void sendData(object lobjSubStructure, Type pMessageType)

@@ -3,8 +3,7 @@ using System;
 namespace Constants
 {
     /// <summary>
-    /// Holds the column and field names of a security record. NUMBER_OF_SECURITY_PARAMETERS is 18,
-    /// while only 17 f_ names are declared here.
+    /// Holds the column and field names of a security record, NUMBER_OF_SECURITY_PARAMETERS of them.
     /// </summary>
     public class SecurityBean
     {
@@ -23,11 +22,7 @@ namespace Constants
         public static String f_LastUpdatedAt = "LastUpdatedAt";
         public static String f_Field1 = "Field1";
         public static String f_Field2 = "Field2";
-        /// <summary>
-        /// f_Field3 holds "Field4", the same value as f_Field4. Code that reads by name will use
-        /// one column for both.
-        /// </summary>
-        public static String f_Field3 = "Field4";
+        public static String f_Field3 = "Field3";
         public static String f_Field4 = "Field4";
         public static String f_RowState = "RowState";
 

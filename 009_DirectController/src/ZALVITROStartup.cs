@@ -457,7 +457,7 @@ namespace DirectController
                             objOpenIntrestMessageBean.FillMessage(args.objMessage, args.objMessageType);
                             if (objOpenIntrestMessageBean != null)
                             {
-                                List<string> lstClient = modMain.gobjZALVITROCurrencyDirectController.GetDataCollection.GetClientCollectionForMarketByPrice60(objOpenIntrestMessageBean.TOKEN);
+                                List<string> lstClient = modMain.gobjZALVITROCommodityDirectController.GetDataCollection.GetClientCollectionForMarketByPrice60(objOpenIntrestMessageBean.TOKEN);
                                 if (lstClient.Count > 0)
                                 {
                                     ClientData objClientData = new ClientData();

@@ -3,15 +3,17 @@ namespace DirectMessageController.Buffer
 	using System;
 	using System.Collections;
 	using System.Collections.Concurrent;
+	using System.Runtime.CompilerServices;
 
 	/// <summary>
-	/// Lookup of contract values by instrument code, created on first use. Nothing here is
-	/// synchronized.
+	/// Lookup of contract values by instrument code, created on first use. Creating and adding
+	/// are synchronized.
 	/// </summary>
 	public static class ContractCollection
 	{
 		static Hashtable mobjContractCollection;
 
+		[MethodImpl(MethodImplOptions.Synchronized)]
 		public static Hashtable GetDataCollectionInstance()
 		{
 			if (mobjContractCollection == null)
@@ -20,6 +22,7 @@ namespace DirectMessageController.Buffer
 			return mobjContractCollection;
 		}
 
+		[MethodImpl(MethodImplOptions.Synchronized)]
 		public static void AddValueInCollection(long pintKey, Int32 pobjValue)
 		{
 
@@ -44,9 +47,10 @@ namespace DirectMessageController.Buffer
 
 			if (mobjContractCollection != null)
 			{
-				// Keys must be boxed as long; an unknown code gives null, and unboxing null
-				// throws. 1 is returned only before any value has been stored.
-				return (Int32)mobjContractCollection[pintKey];
+				// Keys must be boxed as long; an unknown code gives null, and then 1 is
+				// returned, as before any value has been stored.
+				object lobjValue = mobjContractCollection[pintKey];
+				return lobjValue != null ? (Int32)lobjValue : 1;
 			}
 			else
 				return 1;

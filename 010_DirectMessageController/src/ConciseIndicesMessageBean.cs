@@ -33,8 +33,8 @@ namespace DirectMessageController
 				IndexValue = loMsgBean.IndexValue;
 				Time = loMsgBean.Time;
 				INDEXCODE = loMsgBean.IndexCode;
-				// With no previous close for this IndexId, IndexChangeValue keeps the value from
-				// the last fill, which starts at 0.
+				// With no previous close for this IndexId, IndexChangeValue is sent as 0.
+				IndexChangeValue = 0;
 				if (SensexBCastBase.prevcloseHash.Contains(IndexId))
 
 				{

@@ -19,6 +19,7 @@ namespace DirectMessageController
         //  first collection of specific login key contain msg for market watch , secon contnt for market picture and third for index
         private ConcurrentDictionary<string, List<ObservableCollection<ConcurrentDictionary<long, string>>>> mobjDataCollection;
         private static CancellationTokenSource cts;
+        private static readonly object ctsLock = new object();
         /// <summary>
         /// Only stores the flag; nothing in this class reads it.
         /// </summary>
@@ -370,6 +371,7 @@ namespace DirectMessageController
         /// <returns>Mapped commonscriptcode</returns>
         public string GetCommonScriptCode(int pintScriptCode)
         {
+            lock (ctsLock)
             try
             {
                 // A new token source is made on every call and stored in a static field, so it is

@@ -1,4 +1,5 @@
 using System.Collections;
+using System.Runtime.CompilerServices;
 
 namespace DirectMessageController
 {
@@ -11,9 +12,10 @@ namespace DirectMessageController
 		/// Created lazily and shared by every caller in the process.
 		/// </summary>
 		private static Hashtable mobjLPPDataCollection;
+		[MethodImpl(MethodImplOptions.Synchronized)]
 		public static Hashtable GetDataCollectionInstance()
 		{
-			// The check and the create are not locked. The table itself is a plain Hashtable.
+			// The check and the create are locked. The table itself is a plain Hashtable.
 			if(mobjLPPDataCollection==null)
 				mobjLPPDataCollection = new Hashtable();
 
@@ -21,6 +23,7 @@ namespace DirectMessageController
 		}
 		//Method used by threads to insert LPPDetail data structure into hashtable with the key
 		// and Instance of LPPDetail as value and store in mobjLPPDataCollection
+		[MethodImpl(MethodImplOptions.Synchronized)]
 		public static void AddValueInCollection(long pintKey,LPPDetail pobjValue)
 		{
 			if(mobjLPPDataCollection!=null)

@@ -229,6 +229,8 @@ namespace DirectMessageController
 
                 if (Market == 4)
                     v_NetChange = (Int32)(((Convert.ToDouble(LastTradePrice) * 10000 - ClosePrice)));
+                else if (Source == 1 && Market == 3)
+                    v_NetChange = (Int32)(((Convert.ToDouble(LastTradePrice) * Math.Pow(10, Global.DecimalLocator) - ClosePrice)));
                 else
                     v_NetChange = (Int32)(((Convert.ToDouble(LastTradePrice) * 100 - ClosePrice)));
                 
@@ -663,7 +665,7 @@ namespace DirectMessageController
                 l_strBuilder.Append("|");
                 l_strBuilder.Append("|");
 
-                // This value is computed the same way as in GetMessage, but this method never
+                // This value is computed much as in GetMessage, but this method never
                 // writes it. Only the separators below depend on the market.
                 int v_NetChange = 0;
 

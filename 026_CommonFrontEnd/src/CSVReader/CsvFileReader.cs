@@ -85,10 +85,20 @@ namespace CommonFrontEnd.CSVReader
                 // Eat up to and including next comma
                 while (pos < row.LineText.Length && row.LineText[pos] != ',')
                     pos++;
-                // Consumes the comma. A trailing comma adds no empty last field: a, gives the
-                // single field a.
+                // Consumes the comma. A trailing comma adds an empty last field: a, gives the
+                // fields a and an empty one.
                 if (pos < row.LineText.Length)
+                {
                     pos++;
+                    if (pos == row.LineText.Length)
+                    {
+                        if (rows < row.Count)
+                            row[rows] = string.Empty;
+                        else
+                            row.Add(string.Empty);
+                        rows++;
+                    }
+                }
             }
             // Delete any unused items
             while (row.Count > rows)

@@ -45,9 +45,9 @@ namespace CommonFrontEnd.CSVReader
                 // Add separator if this isn't the first value
                 if (!firstColumn)
                     builder.Append(',');
-                // Implement special handling for values that contain comma or quote
+                // Implement special handling for values that contain comma, quote or line break
                 // Enclose in quotes and double up any double quotes
-                if (value.IndexOfAny(new char[] { '"', ',' }) != -1)
+                if (value.IndexOfAny(new char[] { '"', ',', '\r', '\n' }) != -1)
                     builder.AppendFormat(b.wn.싩쌔(), value.Replace(b.wn.싰싷(), b.wn.싩슧()));
                 else
                     builder.Append(value);

@@ -88,7 +88,7 @@ namespace CommonFrontEnd.ViewModel.Order
                             clientinputEnabled = false;
                         }
                     }
-                    else
+                    else if (!IsBOW)
                     {
                         clientinputEnabled = true;
                         LostFocusClientID();
@@ -171,13 +171,12 @@ namespace CommonFrontEnd.ViewModel.Order
                                         if (ScripSelectedSegment == Enumerations.Order.ScripSegment.Equity.ToString() || ScripSelectedSegment == Enumerations.Order.ScripSegment.Debt.ToString())
                                         {
                                             txtParticipantCode = MasterSharedMemory.objClientMasterDict.Values.Where(x => mCircuitBreaker ? x.CircuitStatus && (IsSelectedClientFromPopUp ? x.CompleteClientId == ShortClientSelectedText : true) : (IsSelectedClientFromPopUp ? x.CompleteClientId == ShortClientSelectedText : true)).FirstOrDefault()?.CPCodeEquity;
-                                            // The fallback reads ClientType from the first
-                                            // circuit-filtered client, not from the selected one.
-                                            // Unlike the lookups above, it has no null guard.
+                                            // The fallback reads ClientType from the selected
+                                            // client, using the same predicate as the lookup above.
                                             if (txtParticipantCode == null)
                                             {
-                                                if (MasterSharedMemory.objClientMasterDict.Values.Where(x => mCircuitBreaker ? x.CircuitStatus : true).FirstOrDefault().ClientType.ToUpper() == Enumerations.Order.ClientTypes.INST.ToString() ||
-                                                                                          MasterSharedMemory.objClientMasterDict.Values.Where(x => mCircuitBreaker ? x.CircuitStatus : true).FirstOrDefault().ClientType.ToUpper() == Enumerations.Order.ClientTypes.SPLCLI.ToString())
+                                                if (MasterSharedMemory.objClientMasterDict.Values.Where(x => mCircuitBreaker ? x.CircuitStatus && (IsSelectedClientFromPopUp ? x.CompleteClientId == ShortClientSelectedText : true) : (IsSelectedClientFromPopUp ? x.CompleteClientId == ShortClientSelectedText : true)).FirstOrDefault()?.ClientType?.ToUpper() == Enumerations.Order.ClientTypes.INST.ToString() ||
+                                                                                          MasterSharedMemory.objClientMasterDict.Values.Where(x => mCircuitBreaker ? x.CircuitStatus && (IsSelectedClientFromPopUp ? x.CompleteClientId == ShortClientSelectedText : true) : (IsSelectedClientFromPopUp ? x.CompleteClientId == ShortClientSelectedText : true)).FirstOrDefault()?.ClientType?.ToUpper() == Enumerations.Order.ClientTypes.SPLCLI.ToString())
                                                     txtParticipantCode = Enumerations.Order.ClientTypes.INST.ToString();
                                                 else
                                                     txtParticipantCode = string.Empty;
@@ -188,8 +187,8 @@ namespace CommonFrontEnd.ViewModel.Order
                                             txtParticipantCode = MasterSharedMemory.objClientMasterDict.Values.Where(x => mCircuitBreaker ? x.CircuitStatus && (IsSelectedClientFromPopUp ? x.CompleteClientId == ShortClientSelectedText : true) : (IsSelectedClientFromPopUp ? x.CompleteClientId == ShortClientSelectedText : true)).FirstOrDefault()?.CPCodeEgr;
                                             if (txtParticipantCode == null)
                                             {
-                                                if (MasterSharedMemory.objClientMasterDict.Values.Where(x => mCircuitBreaker ? x.CircuitStatus : true).FirstOrDefault().ClientType.ToUpper() == Enumerations.Order.ClientTypes.INST.ToString() ||
-                                                                                          MasterSharedMemory.objClientMasterDict.Values.Where(x => mCircuitBreaker ? x.CircuitStatus : true).FirstOrDefault().ClientType.ToUpper() == Enumerations.Order.ClientTypes.SPLCLI.ToString())
+                                                if (MasterSharedMemory.objClientMasterDict.Values.Where(x => mCircuitBreaker ? x.CircuitStatus && (IsSelectedClientFromPopUp ? x.CompleteClientId == ShortClientSelectedText : true) : (IsSelectedClientFromPopUp ? x.CompleteClientId == ShortClientSelectedText : true)).FirstOrDefault()?.ClientType?.ToUpper() == Enumerations.Order.ClientTypes.INST.ToString() ||
+                                                                                          MasterSharedMemory.objClientMasterDict.Values.Where(x => mCircuitBreaker ? x.CircuitStatus && (IsSelectedClientFromPopUp ? x.CompleteClientId == ShortClientSelectedText : true) : (IsSelectedClientFromPopUp ? x.CompleteClientId == ShortClientSelectedText : true)).FirstOrDefault()?.ClientType?.ToUpper() == Enumerations.Order.ClientTypes.SPLCLI.ToString())
                                                     txtParticipantCode = Enumerations.Order.ClientTypes.INST.ToString();
                                                 else
                                                     txtParticipantCode = string.Empty;

@@ -140,7 +140,8 @@ namespace CommonFrontEnd.Common
 
         /// <summary>
         /// Left and Right are always marked handled, even when focus stays put. Up and Down are
-        /// not, so the grid's own key handling still runs afterwards.
+        /// marked handled only when a target cell is found; otherwise the grid's own key handling
+        /// still runs afterwards.
         /// </summary>
         void CustomEditableDataGrid_PreviewKeyDown(object sender, System.Windows.Input.KeyEventArgs e)
         {
@@ -210,6 +211,7 @@ namespace CommonFrontEnd.Common
                             DataGridCell next = GetCell(this, temp_row, columnDisplayIndex);
                             if (null != next)
                             {
+                                e.Handled = true;
                                 SelectRow(this, temp_row, next);
                             }
                         }
@@ -220,6 +222,7 @@ namespace CommonFrontEnd.Common
                             DataGridCell next = GetCell(this, temp_row, columnDisplayIndex);
                             if (null != next)
                             {
+                                e.Handled = true;
                                 SelectRow(this, temp_row, next);
                             }
                         }

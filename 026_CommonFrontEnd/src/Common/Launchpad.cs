@@ -58,7 +58,7 @@ namespace CommonFrontEnd.Common
         public void CallKeyMappedFunction(object sender, System.Windows.Input.KeyEventArgs e)
         {
             // The conversion runs before the try block. It returns null for null arguments, and
-            // keyPressed.KeyValue below would then fail outside the handler.
+            // keyPressed.KeyData below would then fail inside the handler, which logs it.
             System.Windows.Forms.KeyEventArgs keyPressed = ConvertKeyEventArgs(e);
             try
             {
@@ -80,7 +80,7 @@ namespace CommonFrontEnd.Common
                         // and B are separate mappings. Mappings are also scoped by the runtime
                         // class name of the sending window.
                         FormKeyMapping objFormKeyMapping = gobjKeyMapController.GetFormKeyCombination
-                             (_objCallFunctionPackage2.CurrentWindowName, Convert.ToInt32(keyPressed.KeyValue));
+                             (_objCallFunctionPackage2.CurrentWindowName, Convert.ToInt32(keyPressed.KeyData));
                      
                         if (objFormKeyMapping != null)
                         {
@@ -201,7 +201,7 @@ namespace CommonFrontEnd.Common
         {
             if (wpfKeyArgs != null)
             {
-                Key wpfKey = wpfKeyArgs.Key;
+                Key wpfKey = wpfKeyArgs.Key == Key.System ? wpfKeyArgs.SystemKey : wpfKeyArgs.Key;
                 ModifierKeys wpfModifiers = wpfKeyArgs.KeyboardDevice.Modifiers;
 
                 // WPF keys are translated through the Win32 virtual-key code, which is what Forms

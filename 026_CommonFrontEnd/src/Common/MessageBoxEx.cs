@@ -436,10 +436,13 @@ namespace CommonFrontEnd.Common
         protected override void OnClosing(System.ComponentModel.CancelEventArgs e)
         {
             base.OnClosing(e);
-            // Closing is cancelled for every result except Yes or No. This includes a close with
-            // no result, such as from the title bar.
+            // When every button is Yes or No, closing is cancelled for every result except Yes or
+            // No. This includes a close with no result, such as from the title bar.
             if (_result != MessageBoxExResults.Yes &&
-                _result != MessageBoxExResults.No)
+                _result != MessageBoxExResults.No &&
+                stpnButtons.Children.OfType<Button>().All(_ =>
+                    ((MessageBoxExButton)_.Tag).Result == MessageBoxExResults.Yes ||
+                    ((MessageBoxExButton)_.Tag).Result == MessageBoxExResults.No))
             {
                 // 閉じないようにキャンセルする
                 e.Cancel = true;

@@ -221,12 +221,11 @@ namespace CommonFrontEnd.Common
                         }
                         // Every char passed char.IsNumber, but that also accepts non-ASCII digits
                         // and gives no length limit, so a long or unusual digit string can still
-                        // make Convert.ToInt64 throw; the catch below then logs it and the result
-                        // stays empty.
-                        long convertedScripCode = Convert.ToInt64(scripCode);
+                        // fail to parse; that is reported as an invalid code.
+                        long convertedScripCode;
                         // Equity and Debt both look up the same master dictionary; only
                         // Derivative, Currency and Commodity have their own.
-                        if (!MasterSharedMemory.objMastertxtDictBaseZALVITRO.ContainsKey(convertedScripCode))
+                        if (!long.TryParse(scripCode, out convertedScripCode) || !MasterSharedMemory.objMastertxtDictBaseZALVITRO.ContainsKey(convertedScripCode))
                         {
                             ValidationResult = b.wn.싽쌠();
                         }
@@ -248,8 +247,8 @@ namespace CommonFrontEnd.Common
                                 return ValidationResult;
                             }
                         }
-                        long convertedScripCode = Convert.ToInt64(scripCode);
-                        if (!MasterSharedMemory.objMastertxtDictBaseZALVITRO.ContainsKey(convertedScripCode))
+                        long convertedScripCode;
+                        if (!long.TryParse(scripCode, out convertedScripCode) || !MasterSharedMemory.objMastertxtDictBaseZALVITRO.ContainsKey(convertedScripCode))
                         {
                             ValidationResult = b.wn.싽쌠();
                         }
@@ -271,8 +270,8 @@ namespace CommonFrontEnd.Common
                                 return ValidationResult;
                             }
                         }
-                        long convertedScripCode = Convert.ToInt64(scripCode);
-                        if (!MasterSharedMemory.objMasterDerivativeDictBaseZALVITRO.ContainsKey(convertedScripCode))
+                        long convertedScripCode;
+                        if (!long.TryParse(scripCode, out convertedScripCode) || !MasterSharedMemory.objMasterDerivativeDictBaseZALVITRO.ContainsKey(convertedScripCode))
                         {
                             ValidationResult = b.wn.싽쌠();
                         }
@@ -294,8 +293,8 @@ namespace CommonFrontEnd.Common
                                 return ValidationResult;
                             }
                         }
-                        long convertedScripCode = Convert.ToInt64(scripCode);
-                        if (!MasterSharedMemory.objMasterCurrencyDictBaseZALVITRO.ContainsKey(convertedScripCode))
+                        long convertedScripCode;
+                        if (!long.TryParse(scripCode, out convertedScripCode) || !MasterSharedMemory.objMasterCurrencyDictBaseZALVITRO.ContainsKey(convertedScripCode))
                         {
                             ValidationResult = b.wn.싽쌠();
                         }
@@ -317,8 +316,8 @@ namespace CommonFrontEnd.Common
                                 return ValidationResult;
                             }
                         }
-                        long convertedScripCode = Convert.ToInt64(scripCode);
-                        if (!MasterSharedMemory.objMasterCommodityDictBaseZALVITRO.ContainsKey(convertedScripCode))
+                        long convertedScripCode;
+                        if (!long.TryParse(scripCode, out convertedScripCode) || !MasterSharedMemory.objMasterCommodityDictBaseZALVITRO.ContainsKey(convertedScripCode))
                         {
                             ValidationResult = b.wn.싽쌠();
                         }

@@ -405,9 +405,9 @@ namespace CommonFrontEnd.Common
             }
             if (!string.IsNullOrEmpty(trgprice))
             {
-                // Because of the OR, the first clause is always true. Any positive trigger price
-                // is rejected, whatever the order type.
-                if ((OrderType != w.싎슱() || OrderType != w.싎싊()) && Convert.ToDecimal(trgprice) > 0)
+                // A positive trigger price is rejected unless the order type is one of the two
+                // compared here.
+                if ((OrderType != w.싎슱() && OrderType != w.싎싊()) && Convert.ToDecimal(trgprice) > 0)
 
                 {
                     ErrorMessage = w.싊쌓();

@@ -857,12 +857,17 @@ namespace CommonFrontEnd.Common
                         return false;
                     }
                     // This runs for both paths. On the slicing path the code was not looked up in
-                    // objScripMasterDictAll, so an absent key throws into the catch below, which
-                    // returns true.
+                    // objScripMasterDictAll, so an absent key is refused here.
+                    if (!CommonFrontEnd.SharedMemories.MasterSharedMemory.objScripMasterDictAll.ContainsKey(longScripCode) || (CommonFrontEnd.SharedMemories.MasterSharedMemory.objScripMasterDictAll[longScripCode].segmentNo == 1 && !CommonFrontEnd.SharedMemories.MasterSharedMemory.objMastertxtDictBaseZALVITRO.ContainsKey(longScripCode)))
+                    {
+                        ErrorMessage = Strings.ValidScripCode;
+                        MessageCategory = Strings.strMsgBox;
+                        return false;
+                    }
                     if (CommonFrontEnd.SharedMemories.MasterSharedMemory.objScripMasterDictAll[longScripCode].segmentNo == 1)
                     {
-                        // Segment 1 codes must also exist in objMastertxtDictBaseZALVITRO, or the
-                        // indexer throws. Instrument type 'C' is refused with the auction message.
+                        // Segment 1 codes were checked above to exist in objMastertxtDictBaseZALVITRO.
+                        // Instrument type 'C' is refused with the auction message.
                         if (CommonFrontEnd.SharedMemories.MasterSharedMemory.objMastertxtDictBaseZALVITRO[longScripCode].InstrumentType == 'C')
                         {
                             ErrorMessage = Strings.NotAllowedForAuctionScrips;

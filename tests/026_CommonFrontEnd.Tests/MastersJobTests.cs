@@ -40,5 +40,13 @@ namespace CommonFrontEnd.Tests
             Assert.Equal(0, accepted.ReplyCode);
             Assert.Equal(Constants.STR_OrderExistInBook, notice);
         }
+
+        [Fact]
+        public void PriceOfAScripOutsideTheMastersIsRefusedByTheOrderEntrysCheck()
+        {
+            string error = string.Empty, category = string.Empty;
+            Assert.False(Validations.ValidatePrice1("999999", "101.50", ref error, ref category));
+            Assert.Equal(MessageResource.getQtyNotFound(), error);
+        }
     }
 }

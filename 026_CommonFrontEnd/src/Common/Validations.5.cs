@@ -634,8 +634,13 @@ namespace CommonFrontEnd.Common
             }
             long scripcode = 0;
             long.TryParse(scode, out scripcode);
-            // Indexes the scrip dictionary directly, so a code missing from objScripMasterDictAll
-            // throws out of this method. There is no catch here.
+            // A code missing from objScripMasterDictAll is reported as not found.
+            if (!CommonFrontEnd.SharedMemories.MasterSharedMemory.objScripMasterDictAll.ContainsKey(scripcode))
+            {
+                ErrorMessage = MessageResource.getQtyNotFound();
+                MessageCategory = MessageResource.getQtyCategory();
+                return false;
+            }
             double ITickSizes = CommonFrontEnd.SharedMemories.MasterSharedMemory.objScripMasterDictAll[scripcode].TickSize;
 
             double result = 0.0;
@@ -650,10 +655,11 @@ namespace CommonFrontEnd.Common
                 return false;
             }
             int Precision = CommonFrontEnd.SharedMemories.MasterSharedMemory.objScripMasterDictAll[scripcode].Precision;
-            // In paise mode ratestoring stays 0, so the tick-size check below always passes.
+            // In paise mode the text is already scaled and is stored as is for the tick-size check.
             if (InPaise == 'P')
             {
                 RateConverted = result;
+                ratestoring = Convert.ToInt64(RateConverted);
             }
             else
             {

@@ -220,8 +220,7 @@ namespace CommonFrontEnd.Common
                 if (parentInstructionID > 0 && (screenName.ToLower() == "institution order entry" || screenName.ToLower().Contains("basket order") || screenName.ToLower() == "order amendment" || screenName.ToLower() == "quick order"))
                 {
                     // For a CAP parent that is not a buy, the child price must not exceed the
-                    // parent's condition price. The message is set, but this block does not
-                    // return.
+                    // parent's condition price. The message is set and false is returned.
                     if (MainWindowVM.GetInstance.ParentInstructionMemory[parentInstructionID].BuyOrSell != clsConstants.BUY && MainWindowVM.GetInstance.ParentInstructionMemory[parentInstructionID].PriceCondition == PriceConditionType.CAP)
                     {
                         decimal iConditionPrice = 0;
@@ -231,6 +230,7 @@ namespace CommonFrontEnd.Common
                         if (iConditionPrice < (Convert.ToDecimal(pDisclosedQty)))
                         {
                             ErrorMessage = "Price should be less than or equal to Parent Order Condition Price.";
+                            return false;
                         }
                     }
 
@@ -243,6 +243,7 @@ namespace CommonFrontEnd.Common
                         if (iConditionPrice > (Convert.ToDecimal(pDisclosedQty)))
                         {
                             ErrorMessage = "Price should be greater than or equal to Parent Order Condition Price.";
+                            return false;
                         }
                     }
                 }

@@ -48,5 +48,13 @@ namespace CommonFrontEnd.Tests
             Assert.False(Validations.ValidatePrice1("999999", "101.50", ref error, ref category));
             Assert.Equal(MessageResource.getQtyNotFound(), error);
         }
+
+        [Fact]
+        public void MarketProtectionThatIsNoNumberIsRefusedByTheOrderEntrysCheck()
+        {
+            string error = string.Empty, category = string.Empty;
+            Assert.False(Validations.ValidateMarketProtectionPercentageUI("500112", "abc", ref error, ref category));
+            Assert.NotEqual(string.Empty, error);
+        }
     }
 }

@@ -181,11 +181,12 @@ namespace CommonFrontEnd.Common
                     return false;
                 }
 
-                // In the 'P' path lTriggerTick stays 0, so the tick-size check at the end always
-                // passes for it.
+                // In the 'P' path the trigger is already scaled and is stored as is for the
+                // tick-size check at the end.
                 if (InPaise == 'P')
                 {
                     lTriggerPaise = lTriggerPrice;
+                    lTriggerTick = Convert.ToInt64(lTriggerPaise);
                 }
                 else
                 {
@@ -338,6 +339,7 @@ namespace CommonFrontEnd.Common
             /*Method Description : Scripcode ,marketprotectionvalue from UI and errormessage are passed as IPs*/
             /*                   : if marketprotection entered satisfies the conditions list specified then errormessage will be returned*/
             bool retValue = true;
+            decimal lMarketProtection = 0;
 
             try
             {
@@ -352,6 +354,12 @@ namespace CommonFrontEnd.Common
                         retValue = false;
                     }
                     else if (MarketProtectionPercent.Contains(DecimalSeparater.GetStringValue()) && MarketProtectionPercent.StartsWith(DecimalSeparater.GetStringValue()) && MarketProtectionPercent.EndsWith(DecimalSeparater.GetStringValue()))
+                    {
+                        ErrorMessage = ErrorMessageMarketProtectionPercentWrongFormat.ToString();
+                        MessageCategory = CPDisplayMessage.ToString();
+                        retValue = false;
+                    }
+                    else if (!decimal.TryParse(MarketProtectionPercent, out lMarketProtection))
                     {
                         ErrorMessage = ErrorMessageMarketProtectionPercentWrongFormat.ToString();
                         MessageCategory = CPDisplayMessage.ToString();
@@ -448,7 +456,7 @@ namespace CommonFrontEnd.Common
         {
             // The net value of the first limit entry is divided by 100000 before formatting, so
             // g_Limit must hold at least one element.
-            string strNetValue = string.Format("{0:n0}", Limit.g_Limit[0].NetValue / 100000);
+            string strNetValue = string.Format("{0:n2}", Limit.g_Limit[0].NetValue / 100000.0);
             if (strNetValue == "0.00")
             {
                 ErrorMessage = ErrorMessageAuctionLimitForNOD.GetStringValue();
@@ -664,7 +672,9 @@ namespace CommonFrontEnd.Common
             long.TryParse(scode, out scripCode);
 
             int SegmentNo = objScripMasterDictAll[scripCode].segmentNo;
-            // CPCode is a ref parameter, so an empty code comes back to the caller as OWN.
+            // CPCode is a ref parameter, so an empty code comes back to the caller as OWN unless
+            // the dialog below sets it.
+            bool lCPCodeEmpty = string.IsNullOrEmpty(CPCode);
             if (string.IsNullOrEmpty(CPCode))
             {
                 CPCode = StringConstants.OWN;
@@ -697,7 +707,7 @@ namespace CommonFrontEnd.Common
                             MessageCategory = CPDisplayMessage.GetStringValue();
                             return retValue = false;
                         }
-                        if ((ClientType.Trim().ToUpper() == ClientTypes.INST.ToString().Trim().ToUpper() || ClientType.Trim().ToUpper() == ClientTypes.SPLCLI.ToString().Trim().ToUpper()) && string.IsNullOrEmpty(CPCode))
+                        if ((ClientType.Trim().ToUpper() == ClientTypes.INST.ToString().Trim().ToUpper() || ClientType.Trim().ToUpper() == ClientTypes.SPLCLI.ToString().Trim().ToUpper()) && lCPCodeEmpty)
                         {
                             ErrorMessage = ErrorMessageCPCodeDependent.GetStringValue();
                             MessageCategory = CPDisplayMessage.GetStringValue();
@@ -706,7 +716,7 @@ namespace CommonFrontEnd.Common
                             if (CommonFrontEnd.ViewModel.CustomMessageBoxVM.GetInstance.CPShowMessageDialog(ErrorMessage, MessageCategory, screenname))
                             {
                                 ClientType = ClientTypes.CLIENT.ToString().Trim().ToUpper();
-                                if (string.IsNullOrEmpty(CPCode))
+                                if (lCPCodeEmpty)
                                     CPCode = ClientTypes.INST.ToString().Trim().ToUpper();
                                 return true;
                             }
@@ -742,6 +752,7 @@ namespace CommonFrontEnd.Common
                 case (int)ScripSegment.NDerivatives:
                 case (int)ScripSegment.NCommodity:
 
+                    bool lCPCodeEmpty = string.IsNullOrEmpty(CPCode);
                     if (string.IsNullOrEmpty(CPCode))
                     {
                         CPCode = StringConstants.OWN;
@@ -755,7 +766,7 @@ namespace CommonFrontEnd.Common
                             return retValue = false;
                         }
                     }
-                    if (ClientType.Trim().ToUpper() == ClientTypes.OWN.ToString().Trim().ToUpper() && !string.IsNullOrEmpty(CPCode))
+                    if (ClientType.Trim().ToUpper() == ClientTypes.OWN.ToString().Trim().ToUpper() && !lCPCodeEmpty)
                     {
                         ErrorMessage = ErrorMessageCPCodeClientID.GetStringValue();
                         MessageCategory = CPDisplayMessage.GetStringValue();

@@ -717,7 +717,7 @@ namespace CommonFrontEnd.Common
             if (Message.Trim().ToUpper() == Enumerations.Common.TokenValidStatus.VALIDATED.ToString().Trim().ToUpper()
                 && pstrValue.Trim().Length > 0)
             {
-                if (!pstrValue.All(Char.IsNumber))
+                if (!Regex.IsMatch(pstrValue, @"^([0-9]+\.?[0-9]*|\.[0-9]+)$"))
                 {
                     Message = EC_PlaceOrderView.FRONTEND_PRICE_ENTER_VALIDNUMBER;//"Please enter a valid number.";
                 }
@@ -762,9 +762,9 @@ namespace CommonFrontEnd.Common
         {
             try
             {
-                // Leading an error requires the indicator to be at most one character long. A null
-                // input throws and is reported through the catch block.
-                if (!BSIndicator.Equals("B") && !BSIndicator.Equals("S") && BSIndicator.Length <= 1)
+                // Any value other than B or S is an error. A null input throws and is reported
+                // through the catch block.
+                if (!BSIndicator.Equals("B") && !BSIndicator.Equals("S"))
                 {
                     ErrorMessage = EC_PlaceOrderView.FRONTEND_BUYSELL_ENTER_VALID;//Please Enter Valid Buy/Sell Indicator.
                     return false;
@@ -789,7 +789,7 @@ namespace CommonFrontEnd.Common
                     ErrorMessage = EC_PlaceOrderView.FRONTEND_BUYQTY_EMPTY_DATA;//Quantity Cannot be empty.
                     return false;
                 }
-                if (!CommonFunctions.OnlyNumeric(qty) && qty.All(Char.IsDigit))
+                if (!CommonFunctions.OnlyNumeric(qty) || !qty.All(Char.IsDigit))
                 {
                     ErrorMessage = EC_PlaceOrderView.FRONTEND_BUYQTY_ENTER_VALID;//Please Enter Valid Quantity.
                     return false;

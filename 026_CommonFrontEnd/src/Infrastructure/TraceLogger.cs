@@ -240,7 +240,7 @@ namespace CommonFrontEnd.Infrastructure
         {
             // Item1 selects the long listener, Item3 is the stamped time and Item2 is the text.
             // The short listener is written whenever it is registered.
-            if (tupleTrace.Item1)
+            if (tupleTrace.Item1 && Trace.Listeners[UIProcessOrders.LONG_TRACE_SW_FILE_NAME] != null)
             {
                 // Messages containing this constant are written unchanged with a different spacer.
                 // Every other message has its separators replaced.

@@ -395,6 +395,7 @@ namespace CommonFrontEnd.ViewModel.Order
                         if (objMastertxtDictBaseNSE != null)
                         {
                             MarketLot = objMastertxtDictBaseNSE.Where(i => i.Value.ScripCode == Convert.ToInt64(ScripSelectedCode)).Select(i => i.Value.MarketLot).FirstOrDefault();
+                            DisplayMarketLot = MarketLot;
                             // With no matching row, this shows the default of the tick size's
                             // type, which is "0" for a numeric field.
                             TickSize = objMastertxtDictBaseNSE.Where(i => i.Value.ScripCode == Convert.ToInt64(ScripSelectedCode)).Select(i => i.Value.TickSize).FirstOrDefault().ToString();
@@ -410,6 +411,7 @@ namespace CommonFrontEnd.ViewModel.Order
                             if (objMastertxtDictBaseNSE != null)
                             {
                                 MarketLot = objMastertxtDictBaseNSE.Where(i => i.Value.ScripCode == Convert.ToInt64(ScripSelectedCode)).Select(i => i.Value.MarketLot).FirstOrDefault();
+                                DisplayMarketLot = MarketLot;
 
                                 TickSize = objMastertxtDictBaseNSE.Where(i => i.Value.ScripCode == Convert.ToInt64(ScripSelectedCode)).Select(i => i.Value.TickSize).FirstOrDefault().ToString();
                                 Group = CommonFunctions.GetGroupName(ScripSelectedCode, CommonFrontEnd.Common.Enumerations.Exchange.NSE, CommonFrontEnd.Common.Enumerations.Segment.Derivative);
@@ -420,6 +422,7 @@ namespace CommonFrontEnd.ViewModel.Order
                             if (objMasterCurrencyDictBaseNSE != null)
                             {
                                 MarketLot = objMasterCurrencyDictBaseNSE.Where(i => i.Value.ScripCode == Convert.ToInt64(ScripSelectedCode)).Select(i => i.Value.MarketLot).FirstOrDefault();
+                                DisplayMarketLot = MarketLot;
                                 // The currency tick is cast to int before display, so any
                                 // fractional part is dropped.
                                 TickSize = objMasterCurrencyDictBaseNSE.Where(i => i.Value.ScripCode == Convert.ToInt64(ScripSelectedCode)).Select(i => Convert.ToInt32(i.Value.TickSize)).FirstOrDefault().ToString();

@@ -193,7 +193,7 @@ namespace MarketWatch.ViewModel.OTP
         }
         /// <summary>
         /// Asks the server for the registration details of the trader typed into the search box.
-        /// Get stays disabled after this call; nothing in this method enables it again.
+        /// Get stays disabled after a request is sent; it is enabled again only when the trader ID is not a valid number.
         /// </summary>
         private void OnClickOfGetButton_Method()
         {
@@ -203,15 +203,22 @@ namespace MarketWatch.ViewModel.OTP
 
             AdminOTPModel oFTLogOn = new AdminOTPModel();
             oFTLogOn.MemberID = CompanyCredentialsVM.GETInstance.MemberId;
-            // An empty trader ID is sent as 0. Any other text goes through Convert.ToUInt16, which
-            // throws for non-digits or for values above 65535.
+            // An empty trader ID is sent as 0. Any other text must parse as a UInt16; otherwise
+            // no request is sent and Get is enabled again.
             if (string.IsNullOrEmpty(TraderIdSearch))
             {
                 oFTLogOn.TraderID = 0;
             }
             else
             {
-                oFTLogOn.TraderID = Convert.ToUInt16(TraderIdSearch);
+                ushort traderId;
+                if (!UInt16.TryParse(TraderIdSearch, out traderId))
+                {
+                    ReplyTextBox = Localize.EnterTraderId;
+                    isGetEnable = true;
+                    return;
+                }
+                oFTLogOn.TraderID = traderId;
             }
             // 4325 is the message tag this request is sent under. The submit request uses 4326.
             oFTLogOn.MessageTag = 4325;
@@ -231,8 +238,8 @@ namespace MarketWatch.ViewModel.OTP
 
             AdminOTPSubmitRequestModel oFTLogOn = new AdminOTPSubmitRequestModel();
 
-            // The trader ID is converted before validation, so text that is not a number throws
-            // here even when other fields are missing.
+            // The trader ID is converted before validation, so text that is not a number is
+            // reported here even when other fields are missing.
             if (string.IsNullOrEmpty(TraderIdSearch))
             {
                 oFTLogOn.TraderID = 0;
@@ -240,7 +247,13 @@ namespace MarketWatch.ViewModel.OTP
             }
             else
             {
-                oFTLogOn.TraderID = Convert.ToUInt16(TraderIdSearch);
+                ushort traderId;
+                if (!UInt16.TryParse(TraderIdSearch, out traderId))
+                {
+                    ReplyTextBox = Localize.EnterTraderId;
+                    return;
+                }
+                oFTLogOn.TraderID = traderId;
 
             }
 

@@ -30,9 +30,9 @@ namespace MarketWatch
             {
                 return _CloseWindowsOnEscape ?? (_CloseWindowsOnEscape = new RelayCommand(obj =>
                 {
-                    // Looks up the first open BlockDealInfo window; when none is open the command
+                    // Looks up the open window bound to this view model; when none is open the command
                     // does nothing.
-                    Window Messages = (Window)(Application.Current.Windows.OfType<BlockDealInfo>().FirstOrDefault());
+                    Window Messages = Application.Current.Windows.OfType<Window>().FirstOrDefault(w => w.DataContext == this);
                     if (Messages == null)
                         return;
                     CommonFunctions.SetWindowsLocation(Messages);

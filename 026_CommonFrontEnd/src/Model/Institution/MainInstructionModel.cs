@@ -761,7 +761,7 @@ namespace CommonFrontEnd.Model.Institution
             set
             {
                 _IsChangeInstructionType = value;
-                NotifyPropertyChanged(nameof(IsChangeDisclosedQuantity));
+                NotifyPropertyChanged(nameof(IsChangeInstructionType));
             }
         }
         public string ConditionPrice

@@ -28,6 +28,7 @@ namespace CommonFrontEnd.Model.Institution
             set
             {
                 _LogOnStatus = value;
+                NotifyPropertyChanged(x => x.LogOnStatus);
             }
         }
 

@@ -424,7 +424,7 @@ namespace CommonFrontEnd.Model.Institution
             set
             {
                 _conditionPrice = value;
-                if (ConditionPrice != null)
+                if (ConditionPrice != null && ConditionPrice != string.Empty)
                 {
                     ConditionPriceSort = Convert.ToDecimal(ConditionPrice);
                 }

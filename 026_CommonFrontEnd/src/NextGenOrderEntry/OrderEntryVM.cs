@@ -959,7 +959,7 @@ namespace CommonFrontEnd.ViewModel.Order
         }
         /// <summary>
         /// Builds the window title with at most one auction keyword. The three auction keywords are
-        /// first replaced by the Order.Select text so that a keyword never piles up when the title
+        /// first removed so that a keyword never piles up when the title
         /// is rebuilt. A keyword is then appended only for NEquity scrips found in the ZALVITRO master
         /// with a code above zero. For example, if the title already carries the Allow keyword and
         /// the scrip is now Pre_Open, Allow is stripped and Abort is appended. A null title returns
@@ -971,9 +971,9 @@ namespace CommonFrontEnd.ViewModel.Order
             {
                 //To remove the existing Call Auction and/or PreOpen Auction keyword in the Order entry title
                 // so that we could be able to append the same afterwards later.
-                Title = Title.Replace(MSCIndicator.Allow.ToString(), Order.Select.ToString());
-                Title = Title.Replace(MSCIndicator.Abort.ToString(), Order.Select.ToString());
-                Title = Title.Replace(MSCIndicator.Terminate.ToString(), Order.Select.ToString());
+                Title = Title.Replace(MSCIndicator.Allow.ToString(), string.Empty);
+                Title = Title.Replace(MSCIndicator.Abort.ToString(), string.Empty);
+                Title = Title.Replace(MSCIndicator.Terminate.ToString(), string.Empty);
 
 
                 if (ScripSelectedSegment == Segment.NEquity.ToString())

@@ -68,13 +68,13 @@ namespace CommonFrontEnd.Processor.Auction
         }
         /// <summary>
         /// Only the connection reply is handled here; any other reply type leaves oResponse null,
-        /// and reading ReplyCode_s then throws.
+        /// and is ignored.
         /// </summary>
         public void ProcessAuctionResponse(EAuctionOrderBaseReply oOrderReply)
         {
             EAUCTIONCONNREPLY oResponse = new EAUCTIONCONNREPLY();
             oResponse = oOrderReply as EAUCTIONCONNREPLY;
-            if (oResponse.ReplyCode_s == (Int32)ReplyType.Sucess)
+            if (oResponse != null && oResponse.ReplyCode_s == (Int32)ReplyType.Sucess)
             {
                 AuctionOrderRequestProcessor processor = new AuctionOrderRequestProcessor(new AddAuctionOrder());
             }

@@ -18,7 +18,7 @@ namespace CommonFrontEnd.Processor.Auction
             // The result is null when the input is not an auction trade query request.
             AucTradeQueryRequest EBaseRequest = oBaseTradeRequest as AucTradeQueryRequest;
 
-            oeBaseRequest.MsgTag_l = oeBaseRequest.MsgTag_l;
+            if (EBaseRequest != null) oeBaseRequest.MsgTag_l = EBaseRequest.MsgTag_l;
 
             return oeBaseRequest;
 

@@ -858,9 +858,9 @@ namespace CommonFrontEnd.Processor.BOW
                 // other screen the general TouchlineMarketWatchID, which logon sets to 1000.
                 _objHttpRequest.MarketWatchID = ScreenId == 3 ? AppInfo.GETInstance.ParentTouchlineMarketWatchID : ScreenId == 4 ? AppInfo.GETInstance.SplitTouchlineMarketWatchID : AppInfo.GETInstance.TouchlineMarketWatchID;
 
-                // This recreates the listener on every touchline request, replacing the static
-                // NseEqtListener before the send below.
-                StartNseEqtConnection();
+                // The listener is started here only if it has not been created yet.
+                if (NseEqtListener == null)
+                    StartNseEqtConnection();
                 if (NseEqtListener != null)
                     NseEqtListener.SendToDLL(_objHttpRequest, (int)Bow_MessageType.BowTouchlineRequestMessageType, (int)Bow_MessageType.BowBCastRequestMessageType);
             }

@@ -1480,6 +1480,10 @@ namespace CommonFrontEnd.Processor.INST
                                     {
                                         replyEmpModelNew.ValueLimit = 0;
                                     }
+                                    else
+                                    {
+                                        replyEmpModelNew.ValueLimit = SuccessCollection.ValueLimit;
+                                    }
                                     replyEmpModelNew.AUDFlag = SuccessCollection.AUDFlag;
                                     replyEmpModelNew.selectedExchange = SuccessCollection.selectedExchange;
                                     replyEmpModelNew.selectedBrokerType = SuccessCollection.selectedBrokerType;
@@ -1603,6 +1607,9 @@ namespace CommonFrontEnd.Processor.INST
                             }
                             else if (eInstituteBrokerEmpanelmentResponse.ReplyCode != 0)
                             {
+                                long FailKey = Convert.ToInt64(eInstituteBrokerEmpanelmentResponse.SourceMember.ToString() + SIngletonClass.GETInstance.EmpanelBrokerId.ToString());
+                                if (MainWindowVM.GetInstance.BrokerEmpanelmentMemory != null && MainWindowVM.GetInstance.BrokerEmpanelmentMemory.ContainsKey(FailKey))
+                                    replyEmpModel = MainWindowVM.GetInstance.BrokerEmpanelmentMemory[FailKey];
                                 replyEmpModel.AUDFlag = string.Empty;
                                 replyEmpModel.Isselected = false;
                                 BrokerEmpanelmentVM.GetInstance.totalUnsuccessfulRequest = BrokerEmpanelmentVM.GetInstance.totalUnsuccessfulRequest + 1;
@@ -1955,7 +1962,7 @@ namespace CommonFrontEnd.Processor.INST
                 if (eOtherTerminalOrderResponse.ReplyCode == 0)
                 {
                     int SplitInstructionID = eOtherTerminalOrderResponse.SplitInstructionID;
-                    MainInstructionModel mwIModel = new MainInstructionModel();
+                    MainInstructionModel mwIModel = null;
                     // Key of the first position record for this split, used below to decide
                     // whether a position has already arrived.
                     string key = SplitInstructionID.ToString() + CommonRegAreaStrings.Dash + "1";
@@ -2347,8 +2354,7 @@ namespace CommonFrontEnd.Processor.INST
         {
             if (objWrite == null)
                 CreateBOWOrderFile();  // BOW order creation occured after OPD response
-            else
-                objWrite.WriteLine(Oordermodel.ScripCode.ToString() + ',' + Oordermodel.OrderId + ',' + Oordermodel.MessageTag.ToString());            
+            objWrite.WriteLine(Oordermodel.ScripCode.ToString() + ',' + Oordermodel.OrderId + ',' + Oordermodel.MessageTag.ToString());            
         }
         public static void CloseBowOrderFile()
         {
@@ -2436,12 +2442,12 @@ namespace CommonFrontEnd.Processor.INST
                                             DealerTraderViewModel.GetInstance.MappedTraderList[j].BrokerEmpanelShortName = eBrokerEmpanelmentModel.BrokerEmpanelShortName;
                                             DealerTraderViewModel.GetInstance.MappedTraderList[j].Exchange = eBrokerEmpanelmentModel.Exchange;
                                             DealerTraderViewModel.GetInstance.MappedTraderList[j].ValueLimit = eBrokerEmpanelmentModel.ValueLimit;
-                                            // Utilized limit is scaled down by 10^7 with integer
-                                            // division, which drops any remainder, so 250000000
-                                            // becomes 25. The balance is the value limit times 100
+                                            // Utilized limit is scaled down by 10^7, keeping any
+                                            // fraction, so 250000000 becomes 25 and 255000000
+                                            // becomes 25.5. The balance is the value limit times 100
                                             // minus that amount: a value limit of 50 gives 5000 -
                                             // 25 = 4975.
-                                            long convertedValue = eBrokerEmpanelmentModel.UtilizedLimit / (long)Math.Pow(10, 7);//to convert value to double with decimal vlaue
+                                            double convertedValue = eBrokerEmpanelmentModel.UtilizedLimit / Math.Pow(10, 7);//to convert value to double with decimal vlaue
                                             DealerTraderViewModel.GetInstance.MappedTraderList[j].UtilizedLimit = convertedValue > 0 ? Convert.ToDouble(CommonFunctions.ConvertValue((double)convertedValue, 2)) : 0;
                                             long totalValueLimit = eBrokerEmpanelmentModel.ValueLimit*100;
                                             DealerTraderViewModel.GetInstance.MappedTraderList[j].BalancedLimit = Convert.ToDouble(CommonFunctions.ConvertValue((double)(totalValueLimit - convertedValue), 2));

@@ -29,8 +29,8 @@ namespace CommonFrontEnd.Processor
                 objAdminModelReply.MemberId = AdminModel.MemberID;
                 objAdminModelReply.TraderId = AdminModel.TraderID;
                 objAdminModelReply.MobileNo = AdminModel.MobileNo;
-                // AltMobileNo is filled from MobileNo, so both numbers sent are always the same.
-                objAdminModelReply.AltMobileNo = AdminModel.MobileNo;
+                // AltMobileNo is filled from the alternate number the admin entered.
+                objAdminModelReply.AltMobileNo = AdminModel.AltMobileNo;
                 objAdminModelReply.EmailId = AdminModel.EmailId;
                 objAdminModelReply.BypassFlag = AdminModel.BypassFlag;
                 objAdminModelReply.Filler1 = 0;

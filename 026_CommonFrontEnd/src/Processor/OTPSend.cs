@@ -68,11 +68,14 @@ namespace CommonFrontEnd.Processor
                         MainWindowVM.SendTradeRequest();
                     }
                     OTPVerification oOTPVerification = null;
-                    // If the OTP window is no longer open this is null and Close throws, so the
-                    // timer is not stopped.
+                    // If the OTP window is no longer open this is null and there is nothing to
+                    // close.
                     oOTPVerification = System.Windows.Application.Current.Windows.OfType<OTPVerification>().FirstOrDefault();
+                    if (oOTPVerification != null)
+                    {
                         CommonFunctions.SetWindowsLocation(oOTPVerification);
-                    oOTPVerification.Close();  
+                        oOTPVerification.Close();
+                    }
                     MainWindowVM.OTPTimer.Stop();
 
                 }

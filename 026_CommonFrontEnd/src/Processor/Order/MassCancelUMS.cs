@@ -196,6 +196,7 @@ namespace CommonFrontEnd.Processor.Order
                         else
                         {
                             int correctidx_counter = 0;
+                            foreach (OrderModel clearOrder in MemoryManager.OrderDictionary.Values) clearOrder.NotAffectedOrder = false;
                             while (correctidx_counter < NoOFNotAffected)
                             {
                                 // The entries in the not-affected list are cast to the group type.
@@ -225,10 +226,10 @@ namespace CommonFrontEnd.Processor.Order
 
                             int TotalOrderCount = 0;
                             int TotalStoplossCount = 0;
-                            // Unlike the zero-count branch, this one matches segmentFlag exactly,
-                            // with no widening to 2 or 5.
-                            List<OrderModel> ListMw = MemoryManager.OrderDictionary.Values.ToList().Where(c => (c.InternalOrderStatus == Enumerations.OrderExecutionStatus.Exits.ToString() && c.SegmentFlag == segmentFlag)).ToList();
-                            List<OrderModel> StopMw = MemoryManager.OrderDictionary.Values.ToList().Where(c => (c.InternalOrderStatus == Enumerations.OrderExecutionStatus.StopExist.ToString() && c.SegmentFlag == segmentFlag)).ToList();
+                            // As in the zero-count branch, segment flag 1 also takes in 2 and
+                            // segment flag 4 also takes in 5.
+                            List<OrderModel> ListMw = MemoryManager.OrderDictionary.Values.ToList().Where(c => (c.InternalOrderStatus == Enumerations.OrderExecutionStatus.Exits.ToString() && (c.SegmentFlag == segmentFlag || (segmentFlag == 1 && c.SegmentFlag == 2) || (segmentFlag == 4 && c.SegmentFlag == 5)))).ToList();
+                            List<OrderModel> StopMw = MemoryManager.OrderDictionary.Values.ToList().Where(c => (c.InternalOrderStatus == Enumerations.OrderExecutionStatus.StopExist.ToString() && (c.SegmentFlag == segmentFlag || (segmentFlag == 1 && c.SegmentFlag == 2) || (segmentFlag == 4 && c.SegmentFlag == 5)))).ToList();
                             TotalOrderCount = ListMw.Count;
                             TotalStoplossCount = StopMw.Count;
                             if (ListMw != null && TotalOrderCount > 0)

@@ -303,7 +303,7 @@ namespace CommonFrontEnd.Processor.Order
                             {
                                 OrderModel tempModel = new OrderModel();
                                 MemoryManager.OrderDictionary.TryGetValue(sKey, out tempModel);
-                                // An existing "G" stop-loss entry is not replaced in the store;
+                                // An existing "G" stop-loss entry is replaced in the store;
                                 // listeners are told to remove it as a stop-loss and show it as
                                 // existing.
                                 if (tempModel.OrderType.ToUpper() == "G")
@@ -318,6 +318,8 @@ namespace CommonFrontEnd.Processor.Order
                                     {
                                         LogProcessor.LogExceptionToDB(oModel, "Order Downloaded - Normal Order replace with existing Stop Loss order in MemoryManager.OrderDictionary");
                                     }
+
+                                    MemoryManager.OrderDictionary[sKey] = oModel;
                                 }
                                 else
                                 {

@@ -147,6 +147,7 @@ namespace CommonFrontEnd.Processor.Order
                         // Exits is the internal marker for an order the exchange holds as live.
                         _oOrderModel.InternalOrderStatus = OrderExecutionStatus.Exits.ToString();
                         MemoryManager.OrderDictionary.AddOrUpdate(Key, _oOrderModel, (id, existingVal) => _oOrderModel);
+                        result = true;
                     }
                     else
                     {
@@ -158,8 +159,7 @@ namespace CommonFrontEnd.Processor.Order
                     _oOrderModel.InternalOrderStatus = OrderExecutionStatus.Deleted.ToString();
                     MemoryManager.OrderDictionary.AddOrUpdate(Key, _oOrderModel, (identifier, existingValue) => _oOrderModel);
                 }
-                // result is never set to true here, so callers always get false, even on a
-                // successful update.
+                // result is true only when an accepted reply updated the stored order.
                 return result;
             }
             else

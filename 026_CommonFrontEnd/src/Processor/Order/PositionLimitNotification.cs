@@ -59,9 +59,8 @@ namespace CommonFrontEnd.Processor.Order
                     if (objEMemberPositionUMS != null && objEMemberPositionUMS.lstMemLevelPosDetailUMSGrp != null && objEMemberPositionUMS.lstMemLevelPosDetailUMSGrp.Count > 0)
                     {
                         EMemLevelPosDetailUMSGrp objEMemberPositionDetailUMSGrp = new EMemLevelPosDetailUMSGrp();
-                        // These builders and strings are created once per notice and are not
-                        // cleared between entries, so each entry's text is appended to what
-                        // earlier entries left behind.
+                        // These builders and strings are created once per notice. The builders
+                        // and the option text are cleared at the start of each entry.
                         StringBuilder sbEquity = new StringBuilder();
                         string sSericesType = string.Empty;
                         string sDisplayMessageType = string.Empty;
@@ -74,6 +73,10 @@ namespace CommonFrontEnd.Processor.Order
                         for (int iCounter = 0; iCounter < objEMemberPositionUMS.lstMemLevelPosDetailUMSGrp.Count; iCounter++)
                         {
                             objEMemberPositionDetailUMSGrp = (EMemLevelPosDetailUMSGrp)objEMemberPositionUMS.lstMemLevelPosDetailUMSGrp[iCounter];
+                            sbEquity.Clear();
+                            sbOptionMsg.Clear();
+                            sbL1MW.Clear();
+                            sOption = string.Empty;
                             // Hour and Minute arrive as text. Convert.ToInt32 throws on
                             // non-numeric text, which aborts the rest of the notice.
                             objEMemberPositionDetailUMSGrp.Hour = string.Format(FrontEndKeys.EN_US, Convert.ToInt32(objEMemberPositionDetailUMSGrp.Hour));
@@ -92,8 +95,7 @@ namespace CommonFrontEnd.Processor.Order
                                 sbEquity.Append(MasterSharedMemory.objMasterDerivativeDictBaseZALVITRO.Where(dictionaryEntry => dictionaryEntry.Value.ProductID == objEMemberPositionDetailUMSGrp.ScripCode).Select(x => x.Value.UnderlyingAsset).FirstOrDefault());
                                 var sValue = MasterSharedMemory.objMasterDerivativeDictBaseZALVITRO.Where(dictionaryEntry => dictionaryEntry.Value.ProductID == objEMemberPositionDetailUMSGrp.ScripCode).Select(x => x.Value.OptionType).FirstOrDefault();
                                 // Any option type other than CE or CA is treated as PUT, including
-                                // a missing product. sOption keeps its previous value for segments
-                                // 1 and 7.
+                                // a missing product. sOption stays empty for segments 1 and 7.
                                 if (sValue == FrontEndKeys.CE || sValue == FrontEndKeys.CA) sOption = FrontEndKeys.CALL;
                                 else sOption = FrontEndKeys.PUT;
                             }
@@ -309,7 +311,7 @@ namespace CommonFrontEnd.Processor.Order
                                     sbL1MW.Append(string.Format(FrontEndKeys.L1_MW_REACH_MSG_WTHOUT_CLI,
                                                                  objEMemberPositionDetailUMSGrp.chMemberId, (value / 100), objEMemberPositionDetailUMSGrp.Hour, objEMemberPositionDetailUMSGrp.Minute, sSericesType));
                                 }
-                                else if (sOption == FrontEndKeys.PUT || objEMemberPositionDetailUMSGrp.SegType == 3)
+                                else if (sOption == FrontEndKeys.PUT || objEMemberPositionDetailUMSGrp.SegType == 3 || objEMemberPositionDetailUMSGrp.SegType == 1)
                                 {
                                     if (objEMemberPositionDetailUMSGrp.SegType < 3)
                                     {

@@ -29,6 +29,8 @@ namespace CommonFrontEnd.Processor.Order
                         DateTime _cancelTime = CommonFunctions.GetCurrentTime();
                         for (int iIndex = 0; iIndex < _ackSize; iIndex++)
                         {
+                            try
+                            {
                             ERRMDetailUMSGrp objERRMDetailUMSGrp = new ERRMDetailUMSGrp();
                             objERRMDetailUMSGrp = (ERRMDetailUMSGrp)oRRMAckUMS.lstRRMDetailUMSGrp[iIndex];
                             string strOrderKey = string.Format(Constants.ORDER_KEY, objERRMDetailUMSGrp.ScripCode, objERRMDetailUMSGrp.OrderId);
@@ -71,8 +73,8 @@ namespace CommonFrontEnd.Processor.Order
                                         if (oOrderModel.ScreenId == 6)
                                         {
                                             // OnOrderResponse is invoked without a null check, so
-                                            // a missing subscriber throws and stops the rest of
-                                            // the batch through the catch.
+                                            // a missing subscriber throws and ends this entry
+                                            // through the catch.
                                             OrderProcessor.OnOrderResponse.Invoke(oOrderModel, Enumerations.WindowName.Normal_OE.ToString());
                                         }
                                         else if (oOrderModel.ScreenId == 7)
@@ -128,6 +130,11 @@ namespace CommonFrontEnd.Processor.Order
                                 // An unknown order shows a modal box for each missing entry but
                                 // does not stop the loop.
                                 MessageBox.Show(Constants.RRM_EMPTY_ORDERMST, Constants.INVALID_REQUEST, MessageBoxButton.OK, MessageBoxImage.Asterisk);
+                            }
+                            }
+                            catch (Exception exEntry)
+                            {
+                                ExceptionUtility.LogError(exEntry, -1, "ZALVITRO.ETICommonFrontEnd.Processor.Order." + "RRMOrder()");
                             }
                         }
                     }

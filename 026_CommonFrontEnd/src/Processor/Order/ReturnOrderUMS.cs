@@ -37,9 +37,8 @@ namespace CommonFrontEnd.Processor.Order
                         {
                             EOnlineReturnOrderUMS oOnlineReturnOrderUMS = new EOnlineReturnOrderUMS();
                             oOnlineReturnOrderUMS = (EOnlineReturnOrderUMS)oEOnlineReturnOrder.lstOnlineReturnOrders[i];                            
-                            string Key = string.Format(StaticConstants.UMS_ORDER_DICTIONARY_KEY, oOnlineReturnOrderUMS.ScripCode, oOnlineReturnOrderUMS.OrderId);
-                            // The lookup uses the trimmed key, but the reads and writes below use
-                            // the untrimmed key, so the two must match for an order to be updated.
+                            string Key = string.Format(StaticConstants.UMS_ORDER_DICTIONARY_KEY, oOnlineReturnOrderUMS.ScripCode, oOnlineReturnOrderUMS.OrderId).Trim();
+                            // The lookup and the reads and writes below all use the same trimmed key.
                             // Orders whose key is not present are skipped without notice.
                             if (MemoryManager.OrderDictionary.ContainsKey(Key.Trim()))
                             {

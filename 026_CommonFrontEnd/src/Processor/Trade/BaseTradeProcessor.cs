@@ -186,7 +186,7 @@ namespace CommonFrontEnd.Processor.Trade
                                 }
                                 else if (oTraderTradeUMSGrp.TransactionTag > GlobalDataManager.GETInstance.MaxMessageTag)
                                 {
-                                    GlobalDataManager.GETInstance.MaxMessageTag = Convert.ToInt32(oTraderTrade.MessageTag);
+                                    GlobalDataManager.GETInstance.MaxMessageTag = Convert.ToInt32(oTraderTradeUMSGrp.TransactionTag);
                                 }
 
                                 structTradeUMS.BSFlag = oTraderTradeUMSGrp.BuyOrSell;

@@ -3,6 +3,7 @@ using System.Collections.Generic;
 using System.Linq;
 using System.Threading;
 using System.Windows.Threading;
+using CommonFrontEnd.Global;
 using CommonFrontEnd.Model.Order;
 using CommonFrontEnd.Model.Trade;
 using CommonFrontEnd.Processor;
@@ -80,14 +81,15 @@ namespace CommonFrontEnd.Tests
 
             // A new login starts with empty memories and asks for the day's trades
             // (MainWindowVM.StartTradeDownload).
+            TradeRequest dayTrades = new TradeRequest
+            {
+                AppBeginSequenceNum = 1, AppEndSequenceNum = 1, Exchange = 1, Market = 1, PartitionID = 1,
+                Hour = "0", Minute = "0", Second = "0", Filler = "0", MessageTag = 604
+            };
             OnScreens(() =>
             {
                 MemoryManager.InitializeDefaultMemory();
-                new TradeRequestProcessor(new TraderTradePersonalDownload()).ProcessRequest(new TradeRequest
-                {
-                    AppBeginSequenceNum = 1, AppEndSequenceNum = 1, Exchange = 1, Market = 1, PartitionID = 1,
-                    Hour = "0", Minute = "0", Second = "0", Filler = "0", MessageTag = 604
-                });
+                new TradeRequestProcessor(new TraderTradePersonalDownload()).ProcessRequest(dayTrades);
             });
             WaitFor(() => MemoryManager._taskCompletionFlag, "the end of the trade download");
 
@@ -106,6 +108,14 @@ namespace CommonFrontEnd.Tests
             Assert.Equal(10, scrip.BuyQty);
             Assert.Equal(10, scrip.SellQty);
             Assert.Equal(0, scrip.NetQty);
+
+            // The day's trades asked for again later (the trade request handler's download) leave
+            // the traded quantities of their orders as they were.
+            int downloaded = GlobalDataSource.GetInstance.TradeDownloadCount;
+            OnScreens(() => new TradeRequestProcessor(new TraderTradePersonalDownload()).ProcessRequest(dayTrades));
+            WaitFor(() => GlobalDataSource.GetInstance.TradeDownloadCount == downloaded + MemoryManager.EndOfDownloadCount, "the second trade download");
+            OnScreens(() => { });
+            Assert.Equal(new[] { 10, 10 }, MemoryManager.OrderDictionary.Values.Where(o => o.ScripCode == Scrip).Select(o => o.TradedQty));
         }
     }
 }

@@ -75,6 +75,7 @@ namespace CommonFrontEnd.Processor.Trade
         public void ProcessResponse(EBaseTradeReply oEBaseTraderTradeReply)
         {
             TradeUMS tradeUMS = new TradeUMS();
+            bool isNewTrade = true;
             ProcessTrades(oEBaseTraderTradeReply);
             tradeUMS = ProcessRawResponse(oEBaseTraderTradeReply, (int)MessageTypes.TRADER_OFFLINE_TRADE_REPLY);
             // Limits are validated against the downloaded trade only when not logged in to BOW.
@@ -96,6 +97,7 @@ namespace CommonFrontEnd.Processor.Trade
             }
             else
             {
+                isNewTrade = !MemoryManager.OnlineTradesKeySet.Contains(string.Format("{0}_{1}_{2}", tradeUMS.ScripCode, tradeUMS.TradeID, tradeUMS.BSFlag));
                 TradeMemoryProcessing(tradeUMS);
             }
             #region CRC Mail
@@ -112,7 +114,8 @@ namespace CommonFrontEnd.Processor.Trade
                 if (MemoryManager.OrderDictionary.ContainsKey(orderMemoryKey))
                 {
                     // Under BOW with trade sync on, only pending orders take the quantity and
-                    // value; in every other case the order takes them whatever its status.
+                    // value; in every other case the order takes them whatever its status, for a
+                    // trade not seen before.
                     if (MainWindow.GETInstance.IsBOWLoggedIN && AdminTradeViewVM.BowTradeSyncFlag)
                     {
                         if (MemoryManager.OrderDictionary[orderMemoryKey].InternalOrderStatus == OrderExecutionStatus.Pending.ToString())
@@ -123,7 +126,7 @@ namespace CommonFrontEnd.Processor.Trade
                             MemoryManager.OrderDictionary[orderMemoryKey].NetOrderValue += (tradeUMS.LastQty * tradeUMS.Rate);
                         }
                     }
-                    else
+                    else if (isNewTrade)
                     {
                         MemoryManager.OrderDictionary[orderMemoryKey].TradedQty += tradeUMS.LastQty;
                         MemoryManager.OrderDictionary[orderMemoryKey].NetOrderValue += (tradeUMS.LastQty * tradeUMS.Rate);

@@ -22,7 +22,7 @@ namespace CommonFrontEnd.Tests
     [Collection(GatewayCollection.Name)]
     public class TradeJobTests
     {
-        const long Scrip = 500180;
+        const long Scrip = 500180, AveragedScrip = 532540;
         readonly GatewayFixture gateway;
 
         public TradeJobTests(GatewayFixture fixture)
@@ -34,14 +34,15 @@ namespace CommonFrontEnd.Tests
         /// A buy of one client and a sell of another that cross on the gateway; waits for both
         /// sides' trades in the trade memory.
         /// </summary>
-        void Cross(long scrip)
+        void Cross(long scrip, int quantity = 10, long price = 10150)
         {
+            int before = MemoryManager.TradeMemoryConDict.Values.OfType<TradeUMS>().Count(t => t.ScripCode == scrip);
             OnScreens(() =>
             {
                 foreach (string side in new[] { "B", "S" })
-                    new OrderRequestProcessor(new AddOrder()).ProcessRequest(new OrderModel { ScripCode = scrip, OriginalQty = 10, Price = 10150, BuySellIndicator = side, OrderAction = "A", OrderType = "L", ClientId = side == "B" ? "CLA" : "CLB", ClientType = "CLIENT", OrderRetentionStatus = "EOD", Segment = "Equity" });
+                    new OrderRequestProcessor(new AddOrder()).ProcessRequest(new OrderModel { ScripCode = scrip, OriginalQty = quantity, Price = price, BuySellIndicator = side, OrderAction = "A", OrderType = "L", ClientId = side == "B" ? "CLA" : "CLB", ClientType = "CLIENT", OrderRetentionStatus = "EOD", Segment = "Equity" });
             });
-            WaitFor(() => MemoryManager.TradeMemoryConDict.Values.OfType<TradeUMS>().Count(t => t.ScripCode == scrip) == 2, "the crossing orders' trades");
+            WaitFor(() => MemoryManager.TradeMemoryConDict.Values.OfType<TradeUMS>().Count(t => t.ScripCode == scrip) == before + 2, "the crossing orders' trades");
         }
 
         /// <summary>Runs an action on the screens' thread and waits for it to end.</summary>
@@ -78,6 +79,8 @@ namespace CommonFrontEnd.Tests
         public void TradeDownloadAfterLoginFillsTheTradeMemoryAndTheNetPositions()
         {
             Cross(Scrip);
+            Cross(AveragedScrip, 10, 10150);
+            Cross(AveragedScrip, 30, 10250);
 
             // A new login starts with empty memories and asks for the day's trades
             // (MainWindowVM.StartTradeDownload).
@@ -108,6 +111,10 @@ namespace CommonFrontEnd.Tests
             Assert.Equal(10, scrip.BuyQty);
             Assert.Equal(10, scrip.SellQty);
             Assert.Equal(0, scrip.NetQty);
+
+            // The buyer's average rate weighs each trade by its quantity: 10 at 10150 and 30 at 10250.
+            foreach (var positions in new[] { MemoryManager.NetPositionSWDemoDict, MemoryManager.NetPositionSWDetailsDemoDict })
+                Assert.Equal(10225, ((NetPosition)positions[AveragedScrip + "_CLA"]).AvgBuyRate * 100000000, 3);
 
             // The day's trades asked for again later (the trade request handler's download) leave
             // the traded quantities of their orders as they were.

@@ -782,6 +782,10 @@ namespace CommonFrontEnd.Processor
                         objnetPosition.BuyValue = Scrip_Existing_Position.BuyValue + (trade.LastPx * (trade.LastQty * trade.QuantityMultiplier));
                         objnetPosition.BuyQty = Convert.ToInt32(Scrip_Existing_Position.BuyQty + trade.LastQty);
                         objnetPosition.AvgBuyRate = objnetPosition.BuyValue / (objnetPosition.BuyQty * trade.QuantityMultiplier);
+
+                        objnetPosition.SellQty = Scrip_Existing_Position.SellQty;
+                        objnetPosition.SellValue = Scrip_Existing_Position.SellValue;
+                        objnetPosition.AvgSellRate = Scrip_Existing_Position.AvgSellRate;
                     }
                     // On this branch the sell side is selected by Side == 2, while the buy side is
                     // selected by BSFlag.
@@ -790,13 +794,17 @@ namespace CommonFrontEnd.Processor
                         objnetPosition.SellValue = Scrip_Existing_Position.SellValue + (trade.LastPx * (trade.LastQty * trade.QuantityMultiplier));
                         objnetPosition.SellQty = Convert.ToInt32(Scrip_Existing_Position.SellQty + trade.LastQty);
                         objnetPosition.AvgSellRate = objnetPosition.SellValue / (objnetPosition.SellQty * trade.QuantityMultiplier);
+
+                        objnetPosition.BuyQty = Scrip_Existing_Position.BuyQty;
+                        objnetPosition.BuyValue = Scrip_Existing_Position.BuyValue;
+                        objnetPosition.AvgBuyRate = Scrip_Existing_Position.AvgBuyRate;
                     }
 
-                    // NetQty and NetValue here are taken from the stored position before this
-                    // trade is applied.
-                    objnetPosition.NetQty = Scrip_Existing_Position.BuyQty - Scrip_Existing_Position.SellQty;
-                    objnetPosition.NetValue = Convert.ToInt64((Scrip_Existing_Position.AvgBuyRate *
-                        Scrip_Existing_Position.BuyQty) - (Scrip_Existing_Position.AvgSellRate * Scrip_Existing_Position.SellQty));
+                    // NetQty and NetValue here are taken from the position after this trade is
+                    // applied.
+                    objnetPosition.NetQty = objnetPosition.BuyQty - objnetPosition.SellQty;
+                    objnetPosition.NetValue = Convert.ToInt64((objnetPosition.AvgBuyRate *
+                        objnetPosition.BuyQty) - (objnetPosition.AvgSellRate * objnetPosition.SellQty));
 
                     if (objnetPosition.NetQty != 0)
                     {
@@ -966,12 +974,20 @@ namespace CommonFrontEnd.Processor
                         objnetPosition.BuyValue = Scrip_Existing_Position.BuyValue + (trade.LastPx * (trade.LastQty * trade.QuantityMultiplier));
                         objnetPosition.BuyQty = Convert.ToInt32(Scrip_Existing_Position.BuyQty + trade.LastQty);
                         objnetPosition.AvgBuyRate = objnetPosition.BuyValue / (objnetPosition.BuyQty * trade.QuantityMultiplier);
+
+                        objnetPosition.SellQty = Scrip_Existing_Position.SellQty;
+                        objnetPosition.SellValue = Scrip_Existing_Position.SellValue;
+                        objnetPosition.AvgSellRate = Scrip_Existing_Position.AvgSellRate;
                     }
                     if (trade.BSFlag == "S")
                     {
                         objnetPosition.SellValue = Scrip_Existing_Position.SellValue + (trade.LastPx * (trade.LastQty * trade.QuantityMultiplier));
                         objnetPosition.SellQty = Convert.ToInt32(Scrip_Existing_Position.SellQty + trade.LastQty);
                         objnetPosition.AvgSellRate = objnetPosition.SellValue / (objnetPosition.SellQty * trade.QuantityMultiplier);
+
+                        objnetPosition.BuyQty = Scrip_Existing_Position.BuyQty;
+                        objnetPosition.BuyValue = Scrip_Existing_Position.BuyValue;
+                        objnetPosition.AvgBuyRate = Scrip_Existing_Position.AvgBuyRate;
                     }
 
                     objnetPosition.NetQty = objnetPosition.BuyQty - objnetPosition.SellQty;
@@ -1314,10 +1330,9 @@ namespace CommonFrontEnd.Processor
                                         && ((TradeUMS)x.Value).Side == 1).Count();
                 int totalSell = MemoryManager.TradeMemoryConDict.Where(x => ((TradeUMS)x.Value).ScripCode == scripCode && ((TradeUMS)x.Value).FreeText1.Trim() == clientID
                                         && ((TradeUMS)x.Value).Side == 2).Count();
-                // The average rate is the plain mean of the trade prices, not weighted by
-                // quantity. For example, 10 at 100 and 1 at 200 give 150, while BuyValue gives
-                // 1200 / 11. The divisor is the integer 100000000, so if Average returns a double
-                // the division is in floating point.
+                // The plain mean of the trade prices set here is replaced further down by the
+                // quantity-weighted average, BuyValue / BuyQty. The divisor is the integer
+                // 100000000, so if Average returns a double the division is in floating point.
                 if (totalBuy > 0) objnetPosition.AvgBuyRate = (MemoryManager.TradeMemoryConDict.Where(x => ((TradeUMS)x.Value).ScripCode == scripCode
                                 && ((TradeUMS)x.Value).FreeText1.Trim() == clientID
                                 && ((TradeUMS)x.Value).Side == 1)).Average(k => ((TradeUMS)k.Value).LastPx) / 100000000;
@@ -1349,6 +1364,8 @@ namespace CommonFrontEnd.Processor
 
                 if (totalBuy > 0) objnetPosition.BuyQty = (MemoryManager.TradeMemoryConDict.Where(x => ((TradeUMS)x.Value).ScripCode == Convert.ToInt32(scripCode) && ((TradeUMS)x.Value).FreeText1.Trim() == clientID
                                        && ((TradeUMS)x.Value).Side == 1)).Sum(k => ((TradeUMS)k.Value).LastQty);
+                if (objnetPosition.BuyQty > 0) objnetPosition.AvgBuyRate = objnetPosition.BuyValue / objnetPosition.BuyQty;
+                if (objnetPosition.SellQty > 0) objnetPosition.AvgSellRate = objnetPosition.SellValue / objnetPosition.SellQty;
 
                 objnetPosition.NetQty = objnetPosition.BuyQty - objnetPosition.SellQty;
                 objnetPosition.NetValue = Convert.ToInt64((objnetPosition.AvgBuyRate *
@@ -1602,6 +1619,10 @@ namespace CommonFrontEnd.Processor
 
                 if (totalBuy > 0) objnetPosition.BuyQty = (MemoryManager.TradeMemoryConDict.Where(x => ((TradeUMS)x.Value).ScripCode == Convert.ToInt32(scripCode) && ((TradeUMS)x.Value).FreeText1.Trim() == clientID
                                        && ((TradeUMS)x.Value).Side == 1)).Sum(k => ((TradeUMS)k.Value).LastQty);
+                if (objnetPosition.BuyQty > 0) objnetPosition.AvgBuyRate = MemoryManager.TradeMemoryConDict.Where(x => ((TradeUMS)x.Value).ScripCode == scripCode && ((TradeUMS)x.Value).FreeText1.Trim() == clientID
+                                       && ((TradeUMS)x.Value).Side == 1).Sum(k => ((TradeUMS)k.Value).LastPx / 100000000.0 * ((TradeUMS)k.Value).LastQty) / objnetPosition.BuyQty;
+                if (objnetPosition.SellQty > 0) objnetPosition.AvgSellRate = MemoryManager.TradeMemoryConDict.Where(x => ((TradeUMS)x.Value).ScripCode == scripCode && ((TradeUMS)x.Value).FreeText1.Trim() == clientID
+                                       && ((TradeUMS)x.Value).Side == 2).Sum(k => ((TradeUMS)k.Value).LastPx / 100000000.0 * ((TradeUMS)k.Value).LastQty) / objnetPosition.SellQty;
 
                 objnetPosition.NetQty = objnetPosition.BuyQty - objnetPosition.SellQty;
                 objnetPosition.NetValue = Convert.ToInt64((objnetPosition.AvgBuyRate *
@@ -1915,6 +1936,10 @@ namespace CommonFrontEnd.Processor
 
                 if (totalBuy > 0) objnetPosition.BuyQty = (MemoryManager.TradeMemoryConDict.Where(x => ((TradeUMS)x.Value).ScripCode == Convert.ToInt32(scripCode) && ((TradeUMS)x.Value).FreeText1.Trim() == clientID
                                        && ((TradeUMS)x.Value).Side == 1)).Sum(k => ((TradeUMS)k.Value).LastQty);
+                if (objnetPosition.BuyQty > 0) objnetPosition.AvgBuyRate = MemoryManager.TradeMemoryConDict.Where(x => ((TradeUMS)x.Value).ScripCode == scripCode && ((TradeUMS)x.Value).FreeText1.Trim() == clientID
+                                       && ((TradeUMS)x.Value).Side == 1).Sum(k => ((TradeUMS)k.Value).LastPx / 100000000.0 * ((TradeUMS)k.Value).LastQty) / objnetPosition.BuyQty;
+                if (objnetPosition.SellQty > 0) objnetPosition.AvgSellRate = MemoryManager.TradeMemoryConDict.Where(x => ((TradeUMS)x.Value).ScripCode == scripCode && ((TradeUMS)x.Value).FreeText1.Trim() == clientID
+                                       && ((TradeUMS)x.Value).Side == 2).Sum(k => ((TradeUMS)k.Value).LastPx / 100000000.0 * ((TradeUMS)k.Value).LastQty) / objnetPosition.SellQty;
 
                 objnetPosition.NetQty = objnetPosition.BuyQty - objnetPosition.SellQty;
                 objnetPosition.NetValue = Convert.ToInt64((objnetPosition.AvgBuyRate *

@@ -273,17 +273,17 @@ namespace CommonFrontEnd.SharedMemories
                                 {
                                     // The lists are merged as a union. Distinct keeps one copy of
                                     // a scrip present at both levels.
-                                    UtilityTradeEntitlementParameters.membertraderBlockScripList.AddRange(memberBlockedList);
+                                    UtilityTradeEntitlementParameters.membertraderBlockScripList = UtilityTradeEntitlementParameters.membertraderBlockScripList.Concat(memberBlockedList).ToList();
                                     UtilityTradeEntitlementParameters.membertraderBlockScripList = UtilityTradeEntitlementParameters.membertraderBlockScripList.Distinct().ToList();
                                 }
                                 if (memberAllowedList != null)
                                 {
-                                    UtilityTradeEntitlementParameters.membertraderAllowedScripList.AddRange(memberAllowedList);
+                                    UtilityTradeEntitlementParameters.membertraderAllowedScripList = UtilityTradeEntitlementParameters.membertraderAllowedScripList.Concat(memberAllowedList).ToList();
                                     UtilityTradeEntitlementParameters.membertraderAllowedScripList = UtilityTradeEntitlementParameters.membertraderAllowedScripList.Distinct().ToList();
                                 }
                                 if (memberGroupBlocked != null)
                                 {
-                                    UtilityTradeEntitlementParameters.membertraderGroupBlocked.AddRange(memberGroupBlocked);
+                                    UtilityTradeEntitlementParameters.membertraderGroupBlocked = UtilityTradeEntitlementParameters.membertraderGroupBlocked.Concat(memberGroupBlocked).ToList();
                                     UtilityTradeEntitlementParameters.membertraderGroupBlocked = UtilityTradeEntitlementParameters.membertraderGroupBlocked.Distinct().ToList();
                                 }
                                 // GSM

@@ -113,12 +113,13 @@ namespace CommonFrontEnd.SharedMemories
                     // PadLeft gives exactly three chars, for example "004".
                     binWriter.Write(viewOrderValue.ToString().PadLeft(3, '0').ToCharArray());
                     
-                    // Only T, A, N, or empty (written as N) produce a byte here.
+                    // T and A are written as is. Any other value, including empty or null, is
+                    // written as N.
                     if (trader.ClientViewAT == "T")
                         binWriter.Write('T');
                     else if (trader.ClientViewAT == "A")
                         binWriter.Write('A');
-                    else if (trader.ClientViewAT == string.Empty || trader.ClientViewAT == "N")
+                    else
                         binWriter.Write('N');
 
                     // Each flag takes two binary digits. Allowed puts '1' at the higher index and
@@ -610,6 +611,7 @@ namespace CommonFrontEnd.SharedMemories
                                 if (File.Exists(filename))
                                     File.Delete(filename);
 
+                                objPartitionInfoDict.Clear();
                                 return;
                             }
                         }
@@ -654,6 +656,8 @@ namespace CommonFrontEnd.SharedMemories
                     binWriter.Close();
                     File.Delete(filename);
                 }
+
+                objPartitionInfoDict.Clear();
 
                 ExceptionUtility.LogError(ex);
             }
@@ -798,11 +802,11 @@ namespace CommonFrontEnd.SharedMemories
                         // Fixed-width text fields are cut at the first NUL padding char written by
                         // the writer.
                         trade_UMS.DateTime = new string(binReader.ReadChars(20));
-                        trade_UMS.DateTime = trade_UMS.DateTime.Substring(0, trade_UMS.DateTime.IndexOf('\0'));
+                        trade_UMS.DateTime = trade_UMS.DateTime.Split('\0')[0];
                         trade_UMS.CPCode = new string(binReader.ReadChars(20));
-                        trade_UMS.CPCode = trade_UMS.CPCode.Substring(0, trade_UMS.CPCode.IndexOf('\0'));
+                        trade_UMS.CPCode = trade_UMS.CPCode.Split('\0')[0];
                         trade_UMS.Client = new string(binReader.ReadChars(12));
-                        trade_UMS.Client = trade_UMS.Client.Substring(0, trade_UMS.Client.IndexOf('\0'));
+                        trade_UMS.Client = trade_UMS.Client.Split('\0')[0];
                         trade_UMS.OrderType = binReader.ReadChar().ToString();
                         trade_UMS.BSFlag = new string(binReader.ReadChars(1));
                         trade_UMS.TransactionId = binReader.ReadUInt64();
@@ -816,11 +820,11 @@ namespace CommonFrontEnd.SharedMemories
                         trade_UMS.PartitionID = binReader.ReadUInt16();
                         trade_UMS.SettlNo = new string[3];
                         trade_UMS.SettlNo[0] = new string(binReader.ReadChars(5));
-                        trade_UMS.SettlNo[0] = trade_UMS.SettlNo[0].Substring(0, trade_UMS.SettlNo[0].IndexOf('\0'));
+                        trade_UMS.SettlNo[0] = trade_UMS.SettlNo[0].Split('\0')[0];
                         trade_UMS.SettlNo[1] = new string(binReader.ReadChars(5));
-                        trade_UMS.SettlNo[1] = trade_UMS.SettlNo[1].Substring(0, trade_UMS.SettlNo[1].IndexOf('\0'));
+                        trade_UMS.SettlNo[1] = trade_UMS.SettlNo[1].Split('\0')[0];
                         trade_UMS.SettlNo[2] = new string(binReader.ReadChars(9));
-                        trade_UMS.SettlNo[2] = trade_UMS.SettlNo[2].Substring(0, trade_UMS.SettlNo[2].IndexOf('\0'));
+                        trade_UMS.SettlNo[2] = trade_UMS.SettlNo[2].Split('\0')[0];
                         trade_UMS.SequenceNo = binReader.ReadInt64();
                         trade_UMS.internalSequenceNum = binReader.ReadInt64();
                         trade_UMS.ScripID = CommonFunctions.GetScripId(trade_UMS.ScripCode, Constants.CONST_SEGMENT_EQ);
@@ -854,8 +858,8 @@ namespace CommonFrontEnd.SharedMemories
                         }
 
                         // The duplicate key is ScripCode_TradeID_BSFlag, so both sides of a trade
-                        // are kept. A duplicate is skipped but still consumes an index i, which
-                        // leaves a gap in the dictionary keys.
+                        // are kept. A duplicate is skipped, and a kept trade is keyed by the book
+                        // size, so the keys stay 0..Count-1.
                         string key1 = string.Format("{0}_{1}_{2}", trade_UMS.ScripCode, trade_UMS.TradeID, trade_UMS.BSFlag);
 
                         bool isTradeDuplicate = MemoryManager.OnlineTradesKeySet.Contains(key1);
@@ -864,7 +868,7 @@ namespace CommonFrontEnd.SharedMemories
                         {
                             MemoryManager.OnlineTradesKeySet.Add(key1);
                             MemoryManager.TradeCount++;
-                            MemoryManager.TradeMemoryConDict.TryAdd(i, trade_UMS);
+                            MemoryManager.TradeMemoryConDict.TryAdd(MemoryManager.TradeMemoryConDict.Count, trade_UMS);
                             MemoryManager.InvokeAD2TR(trade_UMS);
                         }
 
@@ -921,6 +925,7 @@ namespace CommonFrontEnd.SharedMemories
             }
             catch (Exception ex)
             {
+                objPartitionInfoDict.Clear();
                 ExceptionUtility.LogError(ex);
             }
             finally

@@ -128,6 +128,7 @@ namespace CommonFrontEnd.SharedMemories
                                     cmd.Transaction = transaction;
                                     // The same command object is reused for every row; only its
                                     // text and parameters change per client.
+                                    cmd.Parameters.Clear();
                                     if (parameters != null) cmd.Parameters.AddRange(parameters);
                                     int rowsAffected = cmd.ExecuteNonQuery();
                                     count++;
@@ -488,9 +489,9 @@ namespace CommonFrontEnd.SharedMemories
                 Segmentdata = new List<BModel>();
                 ScripCodeList = new List<string>();
 
-                // Despite its name, this sequence holds each constituent's NoOfShares value, and
+                // Despite its name, this sequence holds each constituent's ScripCodeSyb value, and
                 // each value drives one output line below.
-                var TotalWeightage = MainListSybas.Where(p => p.IndexID == key.ToString()).Select(p => p.NoOfShares);
+                var TotalWeightage = MainListSybas.Where(p => p.IndexID == key.ToString()).Select(p => p.ScripCodeSyb);
                 var ScripCodelist = MainListSybas.Where(p => p.IndexID == key.ToString());
                 foreach (var ScripvalueData in ScripCodelist)
                 {
@@ -501,7 +502,7 @@ namespace CommonFrontEnd.SharedMemories
                 }
                 foreach (var scripweightage in TotalWeightage)
                 {
-                    // The NoOfShares value is converted to long and used as the scrip number in
+                    // The ScripCodeSyb value is converted to long and used as the scrip number in
                     // the Equity segment.
                     var scripCode = CommonFunctions.GetScripId(Convert.ToInt64(scripweightage), Segments.Equity.ToString());
                     long ScripCodeCode = CommonFunctions.GetScripCodeFromScripID(scripCode);
@@ -545,7 +546,7 @@ namespace CommonFrontEnd.SharedMemories
                                         CultureInfo.InvariantCulture).ToString("yyMMdd");
 
                     // Extract the date from the file.
-                    string TempDate1 = IndicativeFilePath.Substring(IndicativeFilePath.Length - 6, 6);
+                    string TempDate1 = Path.GetFileNameWithoutExtension(IndicativeFilePath).Substring(Path.GetFileNameWithoutExtension(IndicativeFilePath).Length - 6, 6);
                     if (TempDate != TempDate1)
                     {
                         MessageBox.Show("Yesterday's iNAV record not available!\n Some feature may not function properly", "Error", MessageBoxButton.OK);

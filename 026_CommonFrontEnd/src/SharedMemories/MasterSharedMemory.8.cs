@@ -393,12 +393,13 @@ namespace CommonFrontEnd.SharedMemories
             {
                 if (isUnZipped == false)
                 {
-                    // Puts the previous master back when the extraction failed part-way. If a
-                    // partly extracted master already exists, File.Move throws from the finally
-                    // block.
+                    // Puts the previous master back when the extraction failed part-way. A
+                    // partly extracted master is removed first so that the move can succeed.
                     if(File.Exists(pathTemp))
                     {
                         MessageBox.Show("The Master files might have not been updated. Instead Older Masters will be referred", "Warning", MessageBoxButton.OK, MessageBoxImage.Exclamation);
+                        if (File.Exists(pathFile))
+                            File.Delete(pathFile);
                         File.Move(pathTemp, pathFile);
                     }
                 }

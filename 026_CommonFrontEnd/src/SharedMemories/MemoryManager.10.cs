@@ -306,8 +306,8 @@ namespace CommonFrontEnd.SharedMemories
                         }
 
                         // With flag B and an ex-date present, the record date is still taken from
-                        // book-closure start, which this line expects to be set.
-                        if (bcOrRdFlag.Equals("B") && !string.IsNullOrEmpty(exDate))
+                        // book-closure start when that is set.
+                        if (bcOrRdFlag.Equals("B") && !string.IsNullOrEmpty(exDate) && !string.IsNullOrEmpty(bookClosureFrom))
                         {
                             corporateActionModel.recordDate = Convert.ToDateTime(bookClosureFrom).ToString(ApplicationConstants.C_DateFormatWithoutTime);
                             str.Append(" Record Date: " + corporateActionModel.recordDate + "\r\n");

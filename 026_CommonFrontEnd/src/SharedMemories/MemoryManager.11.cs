@@ -202,10 +202,10 @@ namespace CommonFrontEnd.SharedMemories
                                 // stops the whole loop, so later types are not cached.
                                 Type itemTypeName = TypeCache[items[j].Type];
                                 PropertyInfo[] message_items_prop_info = itemTypeName.GetProperties();
-                                // The key is the containing type's name, not the item's, so a
-                                // message with two or more Repeat items throws ArgumentException
-                                // on the second Add and aborts the rest of the initialization.
-                                requestMessageItemTypePropertyInfo.Add(typeName, message_items_prop_info);
+                                // The key is the containing type's name, not the item's, so for a
+                                // message with two or more Repeat items only the first is kept.
+                                if (!requestMessageItemTypePropertyInfo.ContainsKey(typeName))
+                                    requestMessageItemTypePropertyInfo.Add(typeName, message_items_prop_info);
                             }
                         }
 
@@ -222,7 +222,8 @@ namespace CommonFrontEnd.SharedMemories
                             {
                                 Type itemTypeName = TypeCache[items[j].Type];
                                 PropertyInfo[] message_items_prop_info =itemTypeName.GetProperties();
-                                replyMessageItemTypePropertyInfo.Add(typeName, message_items_prop_info);
+                                if (!replyMessageItemTypePropertyInfo.ContainsKey(typeName))
+                                    replyMessageItemTypePropertyInfo.Add(typeName, message_items_prop_info);
                             }
                         }
 
@@ -239,7 +240,8 @@ namespace CommonFrontEnd.SharedMemories
                             {
                                 Type itemTypeName = TypeCache[items[j].Type];
                                 PropertyInfo[] message_items_prop_info = itemTypeName.GetProperties();
-                                umsMessageItemTypePropertyInfo.Add(typeName, message_items_prop_info);
+                                if (!umsMessageItemTypePropertyInfo.ContainsKey(typeName))
+                                    umsMessageItemTypePropertyInfo.Add(typeName, message_items_prop_info);
                             }
                         }
                     }

@@ -198,13 +198,15 @@ namespace CommonFrontEnd.SharedMemories
                     sockXML = new Socket(AddressFamily.InterNetwork,
                         SocketType.Stream, ProtocolType.Tcp);
                     // Connect to the remote endpoint.
+                    connectDone.Reset();
                     sockXML.BeginConnect(remoteEP,
                         new AsyncCallback(ConnectCallback), sockXML);
 
                     // ConnectCallback sets this event on failure as well as success.
-                    // IsScocketConnected is therefore set to true even when EndConnect threw.
-                    // connectDone is never reset, so a second StartClient would not wait.
+                    // The socket state is therefore checked before IsScocketConnected is set.
                     connectDone.WaitOne();
+                    if (!sockXML.Connected)
+                        return;
                     SocketConnection.GETInstance.IsScocketConnected = true;
                     // A 1 ms interval at Send priority. Timer_Tick runs on the UI dispatcher, so
                     // the work it does competes with UI updates.

@@ -663,6 +663,10 @@ namespace CommonFrontEnd.SharedMemories
                         sharedsplitinstdata.NewInstructionStatusDescription = CommonFunctions.UpdateSplitStatusNew(sharedsplitinstdata.SplitInstructionID);
                     }
                 }
+                if (sharedsplitinstdata != null)
+                {
+                    sharedsplitinstdata.BalanceQuantitySplit = Convert.ToString(Convert.ToDecimal(sharedsplitinstdata.SplitQuantity) - Convert.ToDecimal(sharedsplitinstdata.SplitTradedQuantity) - Convert.ToDecimal(sharedsplitinstdata.SplitDeletedQuantity));
+                }
                 if (parentScrfrm != null)
                 {
                     InstitutionParentSplitInstructionViewModel.GetInstance.UpdateValues();

@@ -212,6 +212,7 @@ namespace CommonFrontEnd.SharedMemories
                                             }
                                         }
                                     }
+                                    break;
                                 }
                                 else
                                 {
@@ -437,6 +438,7 @@ namespace CommonFrontEnd.SharedMemories
                                 }
                             }
                         }
+                        break;
                     }
                     else
                     {
@@ -502,6 +504,7 @@ namespace CommonFrontEnd.SharedMemories
                     TradeRequestListBeforePersonalDLoad.Remove(DealerId);
                     if (TradeRequestListBeforePersonalDLoad.Count > 0)
                     {
+                        TradeIdList.Clear();
                         UpdateBunchedTrade(TradeRequestListBeforePersonalDLoad[0]);
                     }
                 }
@@ -712,6 +715,7 @@ namespace CommonFrontEnd.SharedMemories
                         // new key each time. For example, split 55 with counter 7 gives "55", then
                         // Under, then "7".
                         PositionKeyZALVITRO++;
+                        objInstitutionPosition = new OTPositionModel();
                         splitInstructionID = objEInstituteInstructionTradeDetails.SplitInstructionID;
 
                         otherTerminalPositionUMSKey = splitInstructionID.ToString() + StaticStrings.Under + PositionKeyZALVITRO.ToString();
@@ -721,8 +725,8 @@ namespace CommonFrontEnd.SharedMemories
                         objInstitutionPosition.SplitInstructionID = objEInstituteInstructionTradeDetails.SplitInstructionID;
                         objInstitutionPosition.OtherTerminalTradedQuantity = objEInstituteInstructionTradeDetails.Qty;
                         objInstitutionPosition.BuyOrSell = objEInstituteInstructionTradeDetails.BuyOrSell;
-                        objInstitutionPosition.InstMember = objInstitutionInstructionTrade.OppMemberID;
-                        objInstitutionPosition.InstDealer = objInstitutionInstructionTrade.OppTraderID;
+                        objInstitutionPosition.InstMember = objEInstituteInstructionTradeDetails.OppMemberID;
+                        objInstitutionPosition.InstDealer = objEInstituteInstructionTradeDetails.OppTraderID;
                         objInstitutionPosition.ScripCode = objEInstituteInstructionTradeDetails.ScripCode.ToString();
                         objInstitutionPosition.InstMemberDealer = objEInstituteInstructionTradeDetails.OppMemberID.ToString() + StaticStrings.INSTITUTE_POSITION_SEPARATOR.ToString() + objEInstituteInstructionTradeDetails.TradeId.ToString();
                         objInstitutionPosition.MemberID = eInstituteInstructionTradeUMS.SourceMember;

@@ -43,7 +43,7 @@ namespace CommonFrontEnd.SharedMemories
                         ISIN = place.ISIN,
                         ExecutionIntimation = place.ExecutionIntimation == b.wn.싧쌏(),
                         Quantity = place.Quantity.ToString(),
-                        PendingQuantity = ((place.IsDeleted == b.wn.쌋쌂()) ? b.wn.쌋쌀() : place.Quantity.ToString()),
+                        PendingQuantity = ((place.IsDeleted == b.wn.쌋쌂()) ? place.Quantity.ToString() : b.wn.쌋쌀()),
                         SplitDeletedQuantity = place.SplitDeletedQty,
                         TradedQuantity = 0L,
                         DeletedQuantity = place.DeletedQuantity,

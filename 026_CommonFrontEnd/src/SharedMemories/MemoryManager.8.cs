@@ -233,22 +233,22 @@ namespace CommonFrontEnd.SharedMemories
                                         InstitutionInstructionListAcknowledgeViewModel.GetInstance.AcknowledgeInstructionCount = InstitutionInstructionListAcknowledgeViewModel.GetInstance.AcknowledgeInstructionList.Count();
 
                                         // An accepted or rejected status handled by another dealer
-                                        // is only logged here. The return ends the whole handler,
-                                        // so groups after this one in the same message are not
-                                        // processed and the memories below are not touched.
+                                        // is only logged here. The continue ends only this group,
+                                        // so groups after this one in the same message are still
+                                        // processed, and the memories below are not touched for it.
                                         if (SplitInstrdetails.InstructionStatus.ToLower() == FrontEndConstants.Accepted)
                                         {
                                             // The log line is pipe-separated: time, parent id,
                                             // split id, scrip id, side, quantity, decimal price,
                                             // status, then the Bolt member and trader.
                                             CommonFunctions.LogMessage(FrontEndConstants.Instructionlog + splitinstructionrecieved.LastUpdateInDateTimeFormat + "|" + splitinstructionrecieved.ParentInstructionID.ToString() + "|" + SplitInstrdetails.SplitInstructionID.ToString() + "|" + splitinstructionrecieved.ScripID + "|" + SplitInstrdetails.BuyOrSell + "|" + SplitInstrdetails.Quantity.ToString() + "|" + splitinstructionrecieved.PriceInDecimal.ToString() + "|" + SplitInstrdetails.InstructionStatus + "|By Dealer|" + splitinstructionrecieved.BoltMember.ToString() + FrontEndConstants.Member_Trader_Seprator + splitinstructionrecieved.BoltTrader.ToString(), Constants.Logfile + MainWindowVM.LogFileDate + ".txt", Constants.WS_Log_FilePath);
-                                            return;
+                                            continue;
                                         }
 
                                         if (SplitInstrdetails.InstructionStatus.ToLower() == FrontEndConstants.Rejected)
                                         {
                                             CommonFunctions.LogMessage(FrontEndConstants.Instructionlog + splitinstructionrecieved.LastUpdateInDateTimeFormat + "|" + splitinstructionrecieved.ParentInstructionID.ToString() + "|" + SplitInstrdetails.SplitInstructionID.ToString() + "|" + splitinstructionrecieved.ScripID + "|" + SplitInstrdetails.BuyOrSell + "|" + SplitInstrdetails.Quantity.ToString() + "|" + splitinstructionrecieved.PriceInDecimal.ToString() + "|" + SplitInstrdetails.InstructionStatus + "|By Dealer|" + splitinstructionrecieved.BoltMember.ToString() + FrontEndConstants.Member_Trader_Seprator + splitinstructionrecieved.BoltTrader.ToString(), Constants.Logfile + MainWindowVM.LogFileDate + ".txt", Constants.WS_Log_FilePath);
-                                            return;
+                                            continue;
                                         }
                                     }
                                 }
@@ -786,7 +786,7 @@ namespace CommonFrontEnd.SharedMemories
                                 }
                             }
                             // One log line is written for each group that gets through the routing
-                            // above. Groups that return early or are skipped are not logged here.
+                            // above. Groups that end early or are skipped are not logged here.
                             CommonFunctions.LogMessage(Constants.MessageStrings.MemoryManagerLogFileName + splitinstructionrecieved.LastUpdateInDateTimeFormat + FrontEndConstants.Member_Trader_Seprator + MainWindowVM.InstMemberCode + FrontEndConstants.Member_Trader_Seprator + MainWindowVM.InstTraderCode, Constants.Logfile + MainWindowVM.LogFileDate + ".txt", Constants.WS_Log_FilePath);
                         }
                         #endregion Split Details rquest end

@@ -112,6 +112,10 @@ namespace CommonFrontEnd.Tests
             Assert.Equal(10, scrip.SellQty);
             Assert.Equal(0, scrip.NetQty);
 
+            // The detail windows' rows: the buyer's scrip-wise detail and the seller's client-wise one.
+            Assert.Equal(10, Assert.Single(NetPositionMemory.NetPositionSWCWDataCollection, row => row.ClientID == "CLA" && row.ScripCode == Scrip).BuyQty);
+            Assert.Equal(10, Assert.Single(NetPositionMemory.NetPositionCWSWDataCollection, row => row.ClientID == "CLB" && row.ScripCode == Scrip).SellQty);
+
             // The buyer's average rate weighs each trade by its quantity: 10 at 10150 and 30 at 10250.
             foreach (var positions in new[] { MemoryManager.NetPositionSWDemoDict, MemoryManager.NetPositionSWDetailsDemoDict })
                 Assert.Equal(10225, ((NetPosition)positions[AveragedScrip + "_CLA"]).AvgBuyRate * 100000000, 3);

@@ -160,11 +160,7 @@ namespace CommonFrontEnd.SharedMemories
                         _NetPostionClinetView.UnRealPL = Convert.ToInt64(_TotalUnRealPL / Math.Pow(10, CommonFrontEnd.Global.UtilityApplicationDetails.GetInstance.MaxDecimalPoint));
 
                         // The client's row replaces the one shown for it before.
-                        lock (collectionCWLockObject)
-                        {
-                            NetPositionCWDataCollection.Remove(NetPositionCWDataCollection.FirstOrDefault(_row => _row.ClientId == _NetPostionClinetView.ClientId && _row.ClientType == _NetPostionClinetView.ClientType));
-                            NetPositionCWDataCollection.Add(_NetPostionClinetView);
-                        }
+                        UpsertRow(NetPositionCWDataCollection, collectionCWLockObject, x => x.ClientId == _NetPostionClinetView.ClientId && x.ClientType == _NetPostionClinetView.ClientType, _NetPostionClinetView);
                     }
 
 
@@ -206,7 +202,7 @@ namespace CommonFrontEnd.SharedMemories
                         _NetPostionClinetView.GrossSell = item.clientData.Sum(_netpos => ((NetPosition)_netpos).GrossSell);
                         _NetPostionClinetView.NetValue = Convert.ToInt64(_NetPostionClinetView.GrossPurchase - _NetPostionClinetView.GrossSell);
                         // In this branch NetValueD is first stored as a whole number, and it is
-                        // recomputed further down from the already scaled NetValue.
+                        // divided down further below.
                         _NetPostionClinetView.NetValueD = Convert.ToInt64(_NetPostionClinetView.GrossPurchase - _NetPostionClinetView.GrossSell);
                         _NetPostionClinetView.GrossPurchaseString = string.Format(CommonFrontEnd.Global.Constants.PRECISION_2_STRING_FORMAT, ((_NetPostionClinetView.GrossPurchase) / Math.Pow(10, CommonFrontEnd.Global.UtilityApplicationDetails.GetInstance.MaxDecimalPoint)));
                         _NetPostionClinetView.GrossSellString = string.Format(CommonFrontEnd.Global.Constants.PRECISION_2_STRING_FORMAT, ((_NetPostionClinetView.GrossSell) / Math.Pow(10, CommonFrontEnd.Global.UtilityApplicationDetails.GetInstance.MaxDecimalPoint)));
@@ -216,12 +212,13 @@ namespace CommonFrontEnd.SharedMemories
                         Int64 _NetPL = item.clientData.Cast<NetPosition>().Sum(_netpos => _netpos.NetPL);
                         _NetPostionClinetView.NetPL = Convert.ToInt64(_NetPL / Math.Pow(10, CommonFrontEnd.Global.UtilityApplicationDetails.GetInstance.MaxDecimalPoint));
                         _NetPostionClinetView.NetValue = Convert.ToInt64(_NetPostionClinetView.NetValue / Math.Pow(10, CommonFrontEnd.Global.UtilityApplicationDetails.GetInstance.MaxDecimalPoint));
-                        _NetPostionClinetView.NetValueD = _NetPostionClinetView.NetValue / Math.Pow(10, CommonFrontEnd.Global.UtilityApplicationDetails.GetInstance.MaxDecimalPoint);
+                        _NetPostionClinetView.NetValueD = _NetPostionClinetView.NetValueD / Math.Pow(10, CommonFrontEnd.Global.UtilityApplicationDetails.GetInstance.MaxDecimalPoint);
                         Int64 _TotalRealPL = item.clientData.Cast<NetPosition>().Sum(_netpos => _netpos.RealPL);
                         _NetPostionClinetView.RealPL = Convert.ToInt64(_TotalRealPL / Math.Pow(10, CommonFrontEnd.Global.UtilityApplicationDetails.GetInstance.MaxDecimalPoint));
 
                         Int64 _TotalUnRealPL = item.clientData.Cast<NetPosition>().Sum(_netpos => _netpos.UnRealPL);
                         _NetPostionClinetView.UnRealPL = Convert.ToInt64(_TotalUnRealPL / Math.Pow(10, CommonFrontEnd.Global.UtilityApplicationDetails.GetInstance.MaxDecimalPoint));
+                        UpsertRow(NetPositionCWDataCollection, collectionCWLockObject, x => x.TraderId == _NetPostionClinetView.TraderId, _NetPostionClinetView);
                     }
 
 
@@ -318,11 +315,7 @@ namespace CommonFrontEnd.SharedMemories
                     }
 
                     // The scrip's row replaces the one shown for it before.
-                    lock (collectionSWLockObject)
-                    {
-                        NetPositionSWDataCollection.Remove(NetPositionSWDataCollection.FirstOrDefault(_row => _row.ScripCode == _NetPositionSWView.ScripCode));
-                        NetPositionSWDataCollection.Add(_NetPositionSWView);
-                    }
+                    UpsertRow(NetPositionSWDataCollection, collectionSWLockObject, x => x.ScripCode == _NetPositionSWView.ScripCode, _NetPositionSWView);
                 }
             }
             catch (Exception exp)
@@ -428,6 +421,7 @@ namespace CommonFrontEnd.SharedMemories
                                     _netPositionSCWDData.BEPString = string.Format(CommonFrontEnd.Global.Constants.PRECISION_2_STRING_FORMAT, (_netPositionSCWDData.BEP / Math.Pow(10, CommonFrontEnd.Global.UtilityApplicationDetails.GetInstance.MaxDecimalPoint)));
                                 }
                             }
+                            UpsertRow(NetPositionSWCWDataCollection, collectionSWCWLockObject, x => x.ClientID == _netPositionSCWDData.ClientID && x.ClientType == _netPositionSCWDData.ClientType && x.ScripCode == _netPositionSCWDData.ScripCode, _netPositionSCWDData);
                         }
                     }
                     catch (Exception exp)
@@ -477,8 +471,8 @@ namespace CommonFrontEnd.SharedMemories
 
                             _netPositionSCWDData.BuyQty = item.scripData.Cast<NetPosition>().Sum(_netpos => _netpos.BuyQty);
                             _netPositionSCWDData.SellQty = item.scripData.Cast<NetPosition>().Sum(_netpos => _netpos.SellQty);
-                            _netPositionSCWDData.AvgBuyRate = item.scripData.Cast<NetPosition>().Sum(_netpos => _netpos.AvgBuyRate);
-                            _netPositionSCWDData.AvgSellRate = item.scripData.Cast<NetPosition>().Sum(_netpos => _netpos.AvgSellRate);
+                            _netPositionSCWDData.AvgBuyRate = _netPositionSCWDData.BuyQty != 0 ? item.scripData.Cast<NetPosition>().Sum(_netpos => _netpos.AvgBuyRate * _netpos.BuyQty) / _netPositionSCWDData.BuyQty : 0;
+                            _netPositionSCWDData.AvgSellRate = _netPositionSCWDData.SellQty != 0 ? item.scripData.Cast<NetPosition>().Sum(_netpos => _netpos.AvgSellRate * _netpos.SellQty) / _netPositionSCWDData.SellQty : 0;
 
                             double _NetPosBuyValueTotal = item.scripData.Cast<NetPosition>().Sum(_netpos => _netpos.BuyValue);
                             double _NetPosSellValueTotal = item.scripData.Cast<NetPosition>().Sum(_netpos => _netpos.SellValue);
@@ -514,10 +508,9 @@ namespace CommonFrontEnd.SharedMemories
                             _netPositionSCWDData.UnRealPL = Convert.ToInt64(_UnRealPL / Math.Pow(10, CommonFrontEnd.Global.UtilityApplicationDetails.GetInstance.MaxDecimalPoint));
                             if (_netPositionSCWDData.NetQty != 0)
                             {
-                                // This divisor leaves out the tradable lot value that the trader
-                                // branch includes, so the two views agree only when the lot value
-                                // is 1.
-                                _netPositionSCWDData.BEP = Convert.ToInt64((_netPositionSCWDData.NetValue * 10000) / (_netPositionSCWDData.NetQty * QuantityMultiplier));
+                                // This divisor includes the tradable lot value, as the trader
+                                // branch does.
+                                _netPositionSCWDData.BEP = Convert.ToInt64((_netPositionSCWDData.NetValue * 10000) / (_netPositionSCWDData.NetQty * QuantityMultiplier * CommonFunctions.GetTradableLotValue(_netPositionSCWDData.ScripCode)));
                                 if (Precision == 4)
                                 {
                                     _netPositionSCWDData.BEPString = string.Format(CommonFrontEnd.Global.Constants.PRECISION_4_STRING_FORMAT, (_netPositionSCWDData.BEP / Math.Pow(10, CommonFrontEnd.Global.UtilityApplicationDetails.GetInstance.MaxDecimalPoint)));
@@ -527,6 +520,7 @@ namespace CommonFrontEnd.SharedMemories
                                     _netPositionSCWDData.BEPString = string.Format(CommonFrontEnd.Global.Constants.PRECISION_2_STRING_FORMAT, (_netPositionSCWDData.BEP / Math.Pow(10, CommonFrontEnd.Global.UtilityApplicationDetails.GetInstance.MaxDecimalPoint)));
                                 }
                             }
+                            UpsertRow(NetPositionSWCWDataCollection, collectionSWCWLockObject, x => x.TraderId == _netPositionSCWDData.TraderId && x.ScripCode == _netPositionSCWDData.ScripCode, _netPositionSCWDData);
                         }
                     }
                     catch (Exception exp)
@@ -634,6 +628,7 @@ namespace CommonFrontEnd.SharedMemories
                                 _netPositionScript.BEP = Convert.ToInt64((_netPositionScript.NetValue) / (_netPositionScript.NetQty * QuantityMultiplier * CommonFunctions.GetTradableLotValue(_netPositionScript.ScripCode)));
 
                             }
+                            UpsertRow(NetPositionCWSWDataCollection, collectionCWSWLockObject, x => x.ScripName == _netPositionScript.ScripName && x.ClientType == _netPositionScript.ClientType && x.ClientID == _netPositionScript.ClientID, _netPositionScript);
                         }
                     }
                     catch (Exception exp)
@@ -681,8 +676,8 @@ namespace CommonFrontEnd.SharedMemories
                             _netPositionScript.ISINNum = _FirstNetPosition.ISINNum;
                             _netPositionScript.BuyQty = item.clientData.Cast<NetPosition>().Sum(_netpos => _netpos.BuyQty);
                             _netPositionScript.SellQty = item.clientData.Cast<NetPosition>().Sum(_netpos => _netpos.SellQty);
-                            _netPositionScript.AvgBuyRate = item.clientData.Cast<NetPosition>().Sum(_netpos => _netpos.AvgBuyRate);
-                            _netPositionScript.AvgSellRate = item.clientData.Cast<NetPosition>().Sum(_netpos => _netpos.AvgSellRate);
+                            _netPositionScript.AvgBuyRate = _netPositionScript.BuyQty != 0 ? item.clientData.Cast<NetPosition>().Sum(_netpos => _netpos.AvgBuyRate * _netpos.BuyQty) / _netPositionScript.BuyQty : 0;
+                            _netPositionScript.AvgSellRate = _netPositionScript.SellQty != 0 ? item.clientData.Cast<NetPosition>().Sum(_netpos => _netpos.AvgSellRate * _netpos.SellQty) / _netPositionScript.SellQty : 0;
                             if (Precision == 4)
                             {
                                 _netPositionScript.AvgBuyRateString = string.Format(CommonFrontEnd.Global.Constants.PRECISION_4_STRING_FORMAT, ((_netPositionScript.AvgBuyRate) / Math.Pow(10, CommonFrontEnd.Global.UtilityApplicationDetails.GetInstance.MaxDecimalPoint)));
@@ -722,11 +717,12 @@ namespace CommonFrontEnd.SharedMemories
                                 CommonFrontEnd.Processor.UMSProcessor.OnTradeCWSWReceived();
                             if (_netPositionScript.NetQty != 0)
                             {
-                                // The divisor leaves out the tradable lot value, and there is no
-                                // 10^4 factor.
-                                _netPositionScript.BEP = Convert.ToInt64((_netPositionScript.NetValue) / (_netPositionScript.NetQty * QuantityMultiplier));
+                                // The divisor includes the tradable lot value, as the trader
+                                // branch does, and there is no 10^4 factor.
+                                _netPositionScript.BEP = Convert.ToInt64((_netPositionScript.NetValue) / (_netPositionScript.NetQty * QuantityMultiplier * CommonFunctions.GetTradableLotValue(_netPositionScript.ScripCode)));
 
                             }
+                            UpsertRow(NetPositionCWSWDataCollection, collectionCWSWLockObject, x => x.TraderId == _netPositionScript.TraderId && x.ScripCode == _netPositionScript.ScripCode, _netPositionScript);
                         }
                     }
                     catch (Exception exp)
@@ -757,6 +753,26 @@ namespace CommonFrontEnd.SharedMemories
             catch (Exception e)
             {
                 ExceptionUtility.LogError(e, -1, CommonFrontEnd.Global.Constants.NPC);
+            }
+        }
+
+        /// <summary>
+        /// Replaces the first row that match selects, or appends row when none matches, while
+        /// holding the collection's lock object.
+        /// </summary>
+        private static void UpsertRow<T>(ObservableCollection<T> collection, object lockObject, Func<T, bool> match, T row)
+        {
+            lock (lockObject)
+            {
+                for (int i = 0; i < collection.Count; i++)
+                {
+                    if (match(collection[i]))
+                    {
+                        collection[i] = row;
+                        return;
+                    }
+                }
+                collection.Add(row);
             }
         }
         #endregion

@@ -232,22 +232,22 @@ namespace CommonFrontEnd.SharedMemories
                 // A null or empty array saves nothing.
                 if (Keys != null && Keys.Length > 0)
                 {
-                    // The generic overload catches and logs its own errors, so one key failing
+                    // SaveUserConfiguration catches and logs its own errors, so one key failing
                     // does not stop the keys after it.
                     foreach (var Key in Keys)
                     {
                         switch (Key)
                         {
                             case "BoltUserSettings":
-                                SaveConfigurationAll<BoltUserSettingsBolt>(ConfigurationMasterMemory.ConfigurationDict, ConfigurationFilePath.ToString().Replace("ConfigurationFiles",globalDataWrapper.GETInstance.FileName), "BoltUserSettings");
+                                SaveUserConfiguration(ConfigurationFilePath.ToString().Replace("ConfigurationFiles",globalDataWrapper.GETInstance.FileName), "BoltUserSettings");
                                 break;
 
                             case "WindowsPosition":
-                                SaveConfigurationAll<BoltUserSettingsTWSSettings>(ConfigurationMasterMemory.ConfigurationDict, ConfigurationFilePath.ToString().Replace("ConfigurationFiles", globalDataWrapper.GETInstance.FileName), "WindowsPosition");
+                                SaveUserConfiguration(ConfigurationFilePath.ToString().Replace("ConfigurationFiles", globalDataWrapper.GETInstance.FileName), "WindowsPosition");
                                 break;
 
                             case "AppSettings":
-                                SaveConfigurationAll<BoltAppSettingsWindowsPosition>(ConfigurationMasterMemory.ConfigurationDict, Profiles.ToString().Replace("Profiles", globalDataWrapper.GETInstance.FileName), "AppSettings");
+                                SaveUserConfiguration(Profiles.ToString().Replace("Profiles", globalDataWrapper.GETInstance.FileName), "AppSettings");
                                 break;
                         }
                     }

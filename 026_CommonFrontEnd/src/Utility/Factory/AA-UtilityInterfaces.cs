@@ -101,6 +101,15 @@ namespace CommonFrontEnd.Utility.Factory
         static IDBProviderFactory()
         {
             dicDBProvider = new Dictionary<string, Type>();
+            Type[] types = Assembly.GetExecutingAssembly().GetTypes();
+            for ( int i = 0; i < types.Length; i++ )
+            {
+                // Types implementing IDBProvider are registered under their upper-cased simple name.
+                if ( types[i].GetInterface(typeof(IDBProvider).ToString()) != null )
+                {
+                    dicDBProvider[types[i].Name.ToUpper()] = types[i];
+                }
+            }
         }
 
         public static IDBProvider CreateInstance( string pstrDBType = "SQLiteDBProvider" )

@@ -29,6 +29,7 @@ namespace CommonFrontEnd.View.Admin
             // Cancel keeps this instance alive for reuse instead of disposing it.
             e.Cancel = true;
             CommonFunctions.SetWindowsLocation(this);
+            Hide();
             if (Owner != null)
             {
                 // Re-enable the owner before focusing it, since a disabled window cannot take

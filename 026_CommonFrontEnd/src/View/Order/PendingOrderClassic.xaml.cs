@@ -230,7 +230,7 @@ namespace CommonFrontEnd.View.Order
 				// one row. With the anchor at 2 and 3 rows selected, count is 6 and Items[5] is
 				// added. Past the last row nothing happens.
 				int count = selectIndex + (((CustomDataGrid)sender).SelectedItems.Count + 1);
-				if (!(count > TraceDataGrid.Items.Count))
+				if (count > 0 && !(count > TraceDataGrid.Items.Count))
 				{
 					((CustomDataGrid)sender).SelectedItems.Add(TraceDataGrid.Items[count - 1]);
 					((CustomDataGrid)sender).ScrollIntoView(TraceDataGrid.Items[count - 1]);

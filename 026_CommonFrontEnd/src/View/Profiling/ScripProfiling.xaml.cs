@@ -92,7 +92,9 @@ namespace CommonFrontEnd.View.Profiling
                 // binding for the edit template have run, so the drop-down opens on a live
                 // control.
                 cell.Dispatcher.Invoke(DispatcherPriority.Background, new Action(() => { }));
-                comboBox.IsDropDownOpen = true;
+                comboBox = cell.Content as ComboBox;
+                if (comboBox != null)
+                    comboBox.IsDropDownOpen = true;
             }
         }
 

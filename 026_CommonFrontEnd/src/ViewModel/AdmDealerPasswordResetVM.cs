@@ -206,8 +206,14 @@ namespace CommonFrontEnd.ViewModel
 
                 // The administrator cannot reset their own login here. The reply names the entered
                 // id and no request is sent. A TraderId that is not a whole number in UInt32 range
-                // throws FormatException or OverflowException, and this method does not catch it.
-                if (Convert.ToUInt32(TraderId) == CommonVMData.GETInstance.DealerId)
+                // gets a message and no request is sent.
+                uint traderIdValue;
+                if (!uint.TryParse(TraderId, out traderIdValue))
+                {
+                    txtReply = Constants.ERRMSG009;
+                    return;
+                }
+                if (traderIdValue == CommonVMData.GETInstance.DealerId)
                 {
                     txtReply = Constants.ModifyDefaultPasswordTouridMsg + TraderId + Constants.DefaultPasswordChangeScreen;
                     return;
@@ -220,10 +226,16 @@ namespace CommonFrontEnd.ViewModel
                     requ.SourceMember = CommonVMData.GETInstance.InstId;
                     requ.RandomKey = 0;
                     requ.SourceTrader = CommonVMData.GETInstance.DealerId;
-                    // Convert.ToInt32 accepts fewer values than the UInt32 check above. An id from
-                    // 2147483648 to 4294967295 passes that check and then throws OverflowException
-                    // here, before any request is sent.
-                    requ.RequestInstTraderId = Convert.ToInt32(TraderId);
+                    // int accepts fewer values than the uint check above. An id from
+                    // 2147483648 to 4294967295 passes that check and then gets a message here,
+                    // before any request is sent.
+                    int requestTraderId;
+                    if (!int.TryParse(TraderId, out requestTraderId))
+                    {
+                        txtReply = Constants.ERRMSG009;
+                        return;
+                    }
+                    requ.RequestInstTraderId = requestTraderId;
                     // Both password fields go out empty. The request names only the dealer to
                     // reset and the administrator sending it. This method sets no reply text when
                     // the request is sent.

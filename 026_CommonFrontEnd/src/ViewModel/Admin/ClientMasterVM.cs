@@ -74,7 +74,7 @@ namespace CommonFrontEnd.ViewModel.Admin
                 }
                 // Picking a row while in Add mode switches to Modify, which also disables the
                 // client ID box.
-                if (SelectedAddModify == ClientAddModify[0])
+                if (value != null && SelectedAddModify == ClientAddModify[0])
                     SelectedAddModify = ClientAddModify[1];
                 NotifyPropertyChanged(CF.TESelectedItem);
             }
@@ -519,7 +519,7 @@ namespace CommonFrontEnd.ViewModel.Admin
                     }
                     // E-mail is optional. When present it must match this pattern after trimming.
                     if (!string.IsNullOrEmpty(EmailAdress) && !Regex.IsMatch((EmailAdress ?? string.Empty).Trim(),
-                                                                        @"\A(?:[a-z0-9!#$%&'*+/=?^_`{|}~-]+(?:\.[a-z0-9!#$%&'*+/=?^_`{|}~-]+)*@(?:(?:(?!-)[a-z][a-z0-9-]*[a-z0-9]\.)*(?!com)[a-z0-9](?:[a-z0-9-]*[a-z0-9])?|\[(?:(?:25[0-5]|2[0-4][0-9]|[01]?[0-9][0-9]?)\.){3}(?:25[0-5]|2[0-4][0-9]|[01]?[0-9][0-9]?|[a-z0-9-]*[a-z0-9]:(?:[\x01-\x08\x0b\x0c\x0e-\x1f\x21-\x5a\x53-\x7f]|\\[\x01-\x09\x0b\x0c\x0e-\x7f])+)\])\z"))
+                                                                        @"\A(?:[a-z0-9!#$%&'*+/=?^_`{|}~-]+(?:\.[a-z0-9!#$%&'*+/=?^_`{|}~-]+)*@(?:(?:(?!-)[a-z][a-z0-9-]*[a-z0-9]\.)*[a-z0-9](?:[a-z0-9-]*[a-z0-9])?|\[(?:(?:25[0-5]|2[0-4][0-9]|[01]?[0-9][0-9]?)\.){3}(?:25[0-5]|2[0-4][0-9]|[01]?[0-9][0-9]?|[a-z0-9-]*[a-z0-9]:(?:[\x01-\x08\x0b\x0c\x0e-\x1f\x21-\x5a\x53-\x7f]|\\[\x01-\x09\x0b\x0c\x0e-\x7f])+)\])\z", RegexOptions.IgnoreCase))
                     {
                         Replytxt = CF.EmailAddressNotValid;
                         return;
@@ -876,14 +876,15 @@ namespace CommonFrontEnd.ViewModel.Admin
 
                                 if (!string.IsNullOrEmpty(cl))
                                 {
-                                    if (cl.Contains(CF.E))
+                                    decimal parsedCl;
+                                    if (cl.Contains(CF.E) && decimal.TryParse(cl, System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.CurrentCulture, out parsedCl))
                                     {
                                         // ID columns that hold an exponent (for example
-                                        // "1.2345678901E+10") are expanded with decimal.Parse, and
+                                        // "1.2345678901E+10") are expanded with decimal.TryParse, and
                                         // the rule is checked on the expanded digits. Here an ID
-                                        // of 11 chars or more ends the whole file read, because of
+                                        // of more than 11 chars ends the whole file read, because of
                                         // the break.
-                                        if (decimal.Parse(cl, System.Globalization.NumberStyles.Float).ToString().Length >= 11)
+                                        if (parsedCl.ToString().Length > 11)
                                         {
                                             sb.Append("CLIENT ID IS MORE THAN 11 CHARACTERS LONG");
                                             totalErr += 1;
@@ -892,9 +893,9 @@ namespace CommonFrontEnd.ViewModel.Admin
                                     }
                                     else
                                     {
-                                        // In this import a client ID of 11 chars or more is
+                                        // In this import a client ID of more than 11 chars is
                                         // rejected and stops reading the remaining lines.
-                                        if (cl.Length >= 11)
+                                        if (cl.Length > 11)
                                         {
                                             sb.Append("CLIENT ID IS MORE THAN 11 CHARACTERS LONG");
                                             totalErr += 1;
@@ -951,7 +952,7 @@ namespace CommonFrontEnd.ViewModel.Admin
                                                 }
                                                 else
                                                 {
-                                                    sb1.Append(out_int.ToString() + CF.pipeseparator);
+                                                    sb1.Append(out_int.ToString() + "/");
                                                 }
                                             }
                                             else
@@ -978,7 +979,7 @@ namespace CommonFrontEnd.ViewModel.Admin
                                     // Several lines for the same client are merged into one entry
                                     // instead of failing as duplicates.
                                     if (ct.ContainsKey(cl))
-                                        ct[cl] = ct[cl] + CF.pipeseparator + traders;
+                                        ct[cl] = ct[cl] + "/" + traders;
                                     else
                                         ct.Add(cl, traders);
                                 }
@@ -1177,9 +1178,9 @@ namespace CommonFrontEnd.ViewModel.Admin
                                     }
                                     if (!string.IsNullOrEmpty(fields[0]))
                                     {
-                                        if (fields[0].Contains(CF.E))
+                                        decimal localdecimal;
+                                        if (fields[0].Contains(CF.E) && decimal.TryParse(fields[0], System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.CurrentCulture, out localdecimal))
                                         {
-                                            decimal localdecimal = decimal.Parse(fields[0], System.Globalization.NumberStyles.Float);
                                             if (localdecimal.ToString().Length <= 11)
                                             {
                                                 // A client ID is rejected if an earlier line of the
@@ -1311,7 +1312,7 @@ namespace CommonFrontEnd.ViewModel.Admin
                                         {
 
                                             if (!Regex.IsMatch((fields[6] ?? string.Empty).Trim(),
-                                                                      @"\A(?:[a-z0-9!#$%&'*+/=?^_`{|}~-]+(?:\.[a-z0-9!#$%&'*+/=?^_`{|}~-]+)*@(?:(?:(?!-)[a-z][a-z0-9-]*[a-z0-9]\.)*(?!com)[a-z0-9](?:[a-z0-9-]*[a-z0-9])?|\[(?:(?:25[0-5]|2[0-4][0-9]|[01]?[0-9][0-9]?)\.){3}(?:25[0-5]|2[0-4][0-9]|[01]?[0-9][0-9]?|[a-z0-9-]*[a-z0-9]:(?:[\x01-\x08\x0b\x0c\x0e-\x1f\x21-\x5a\x53-\x7f]|\\[\x01-\x09\x0b\x0c\x0e-\x7f])+)\])\z"))
+                                                                      @"\A(?:[a-z0-9!#$%&'*+/=?^_`{|}~-]+(?:\.[a-z0-9!#$%&'*+/=?^_`{|}~-]+)*@(?:(?:(?!-)[a-z][a-z0-9-]*[a-z0-9]\.)*[a-z0-9](?:[a-z0-9-]*[a-z0-9])?|\[(?:(?:25[0-5]|2[0-4][0-9]|[01]?[0-9][0-9]?)\.){3}(?:25[0-5]|2[0-4][0-9]|[01]?[0-9][0-9]?|[a-z0-9-]*[a-z0-9]:(?:[\x01-\x08\x0b\x0c\x0e-\x1f\x21-\x5a\x53-\x7f]|\\[\x01-\x09\x0b\x0c\x0e-\x7f])+)\])\z", RegexOptions.IgnoreCase))
                                             {
                                                 sb.Append("EMAIL ADDRESS NOT VALID; ");
                                                 break;
@@ -1495,7 +1496,7 @@ namespace CommonFrontEnd.ViewModel.Admin
                                 updatedStr = toupdate.Mappedtraders.Split(',').ToList<string>().Union(toCopy.Mappedtraders.Split(',').ToList<string>()).ToList<string>();
                                 updatedStr.Remove(CF.SYLEREL_HYPHEN);
                                 StringBuilder sb = new StringBuilder();
-                                sb.Append(updatedStr[0]);
+                                sb.Append(updatedStr.Count > 0 ? updatedStr[0] : CF.SYLEREL_HYPHEN);
                                 for (int i = 1; i < updatedStr.Count; i++)
                                 {
                                     sb.Append(CF.COMMA + updatedStr[i]);
@@ -1586,13 +1587,13 @@ namespace CommonFrontEnd.ViewModel.Admin
                             writer.Write('\0');
                             break;
                     }
-                    // Mobile, e-mail and mapped traders use ?. here, so a null value gives a null
-                    // buffer instead of a padded field.
-                    buffer = client.Mobile?.PadRight(15, '\0').ToCharArray();
+                    // Mobile, e-mail and mapped traders may be null, so a null value is written
+                    // as a field of '\0' chars.
+                    buffer = (client.Mobile ?? string.Empty).PadRight(15, '\0').ToCharArray();
                     writer.Write(buffer);
-                    buffer = client.EmailAdress?.PadRight(51, '\0').ToCharArray();
+                    buffer = (client.EmailAdress ?? string.Empty).PadRight(51, '\0').ToCharArray();
                     writer.Write(buffer);
-                    buffer = client.Mappedtraders?.PadRight(500, '\0').ToCharArray();
+                    buffer = (client.Mappedtraders ?? string.Empty).PadRight(500, '\0').ToCharArray();
                     writer.Write(buffer);
                     // A new char[] is all '\0', so this writes 42 zero chars as record filler.
                     buffer = new char[42];
@@ -1726,8 +1727,9 @@ namespace CommonFrontEnd.ViewModel.Admin
                             {
                                 existingClient = NewClientMastertCollection.FirstOrDefault(x => x.ClientID == clientId);
                                 bool clientIdTooLong;
-                                if (clientId.Contains(CF.E))
-                                    clientIdTooLong = decimal.Parse(clientId, System.Globalization.NumberStyles.Float).ToString().Length > 11;
+                                decimal parsedClientId;
+                                if (clientId.Contains(CF.E) && decimal.TryParse(clientId, System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.CurrentCulture, out parsedClientId))
+                                    clientIdTooLong = parsedClientId.ToString().Length > 11;
                                 else
                                     clientIdTooLong = clientId.Length > 11;
                                 int status;
@@ -2215,9 +2217,11 @@ namespace CommonFrontEnd.ViewModel.Admin
                             if (!cTraderIDList.Contains(grp.TraderIdSort.ToString())) cTraderIDList.Add(grp.TraderIdSort.ToString());
                         }
                     }
-                    // The group list is rebuilt as a new sorted BindingList, so All and the sort
+                    // The group list is sorted in place, so All and the sort
                     // entry are inserted after sorting to keep them at the top.
-                    cGroupList = new BindingList<string>(cGroupList.OrderBy(grp => grp).ToList());
+                    List<string> sortedGroups = cGroupList.OrderBy(grp => grp).ToList();
+                    cGroupList.Clear();
+                    foreach (string sortedGroup in sortedGroups) cGroupList.Add(sortedGroup);
                     cGroupList.Insert(0, CF.All);
                     cGroupList.Insert(1, CF.SortbyTraderGroup);
                     cTraderIDList.Insert(0, CF.All);

@@ -1074,8 +1074,8 @@ namespace CommonFrontEnd.ViewModel.Admin
 
         /// <summary>
         /// Writes one line of the surveillance export. First comes the group label for "Group",
-        /// then every entry in Line that starts with x and the export separator, with its first two
-        /// characters removed. The first match uses the scrip format and later matches use the
+        /// then every entry in Line that starts with x and the export separator, with that
+        /// prefix removed. The first match uses the scrip format and later matches use the
         /// continuation format. The name says validate, but nothing is checked here; errors are
         /// only logged, so a failed line leaves a partial file.
         /// </summary>
@@ -1094,9 +1094,9 @@ namespace CommonFrontEnd.ViewModel.Admin
                         if (item.StartsWith(x.ToString() + MsgStrings.Export_Split))
                         {
                             if (blockCodes == 0)
-                                ScripwiseList = string.Format(MsgStrings.ScripIDForFileExport, item.Remove(0, 2));
+                                ScripwiseList = string.Format(MsgStrings.ScripIDForFileExport, item.Remove(0, (x.ToString() + MsgStrings.Export_Split).Length));
                             else
-                                ScripwiseList = string.Format(MsgStrings.Remove_zero_char, item.Remove(0, 2));
+                                ScripwiseList = string.Format(MsgStrings.Remove_zero_char, item.Remove(0, (x.ToString() + MsgStrings.Export_Split).Length));
 
                             streamWriter1.Write(ScripwiseList);
                             blockCodes++;
@@ -1854,11 +1854,11 @@ namespace CommonFrontEnd.ViewModel.Admin
                                 }
                                 lineCount++;
                             }
-                            // With any error or warning text, the user sees only the reply
-                            // message. The error window opens only on a clean file.
-                            if (ErrorCollection.Count > 0)
+                            // With no error or warning text, the user sees only the reply
+                            // message. The error window opens only when there is such text.
+                            if (ErrorCollection.Count == 0)
                             {
-                                ReplyMessage = MsgStrings.UploadErrorsFound;
+                                ReplyMessage = MsgStrings.NoUploadErrorsFound;
 
                             }
                             else
@@ -1867,7 +1867,7 @@ namespace CommonFrontEnd.ViewModel.Admin
                                            .OfType<ErrorWindow>().FirstOrDefault();
                                 if (window != null)
                                 {
-                                    ReplyMessage = MsgStrings.NoUploadErrorsFound;
+                                    ReplyMessage = MsgStrings.UploadErrorsFound;
                                     window.Activate();
                                     window.ShowDialog();
                                 }
@@ -1876,7 +1876,7 @@ namespace CommonFrontEnd.ViewModel.Admin
                                     window = new ErrorWindow();
                                     window.Activate();
                                     window.Owner = System.Windows.Application.Current.MainWindow;
-                                    ReplyMessage = MsgStrings.NoUploadErrorsFound;
+                                    ReplyMessage = MsgStrings.UploadErrorsFound;
 
 
                                     window.ShowDialog();
@@ -2087,13 +2087,12 @@ namespace CommonFrontEnd.ViewModel.Admin
 
 
                                 var scripEntitlement_ = CreateScripEntitlementKey_MemberTrader();
-                                // With no stored record, or a record without a group list,
-                                // isGroupPresent stays false. The surveillance levels are then not
-                                // checked either, so the scrip cannot be allowed.
-                                if (MasterSharedMemory.objScripEntitlementDictBase.ContainsKey(scripEntitlement_)
-                                    && MasterSharedMemory.objScripEntitlementDictBase[scripEntitlement_].groupBlock != null)
+                                // With no stored record, isGroupPresent stays false and the scrip
+                                // cannot be allowed.
+                                if (MasterSharedMemory.objScripEntitlementDictBase.ContainsKey(scripEntitlement_))
                                 {
-                                    if (MasterSharedMemory.objScripEntitlementDictBase[scripEntitlement_].groupBlock.Contains(GrpMatched))
+                                    if (MasterSharedMemory.objScripEntitlementDictBase[scripEntitlement_].groupBlock != null
+                                        && MasterSharedMemory.objScripEntitlementDictBase[scripEntitlement_].groupBlock.Contains(GrpMatched))
                                     {
                                         isGroupPresent = true;
                                     }

@@ -272,7 +272,7 @@ namespace CommonFrontEnd.ViewModel.Admin
                 int entitlementINFO = 0;
                 // This setting chooses the transport. 1 sends the upload request over the TCP
                 // client; any other value uses SFTP. Convert.ToInt16 throws on a non-numeric
-                // setting, and the outer catch only logs that.
+                // setting, and the outer catch logs and reports that.
                 entitlementINFO = Convert.ToInt16(MainWindowVM.parser.GetSetting("EntitlementTest", "EntitlementINFO"));
 
                 if (entitlementINFO == 1)
@@ -468,13 +468,15 @@ namespace CommonFrontEnd.ViewModel.Admin
             catch (Exception ex)
             {
                 ExceptionUtility.LogError(ex, -1, "");
+                MessageBox.Show("Upload failed: " + ex.Message, "Error", MessageBoxButton.OK, MessageBoxImage.Error);
+                return;
             }
             finally
             {
                 Application.Current.Windows.OfType<Upload_Generate>().FirstOrDefault().btnUpload.IsEnabled = true;
             }
-            // This runs after the try block, so it is reached on success and after a logged
-            // exception, but not after the validation returns above.
+            // This runs after the try block, so it is reached on success, but not after an
+            // exception or the validation returns above.
             MasterSharedMemory.UpdateVersion(value);
         }
 
@@ -620,7 +622,7 @@ namespace CommonFrontEnd.ViewModel.Admin
                         BWData.Write('T');
                     else if (objTrader.ClientViewAT == Status.NOACCESS_AT_MY)
                         BWData.Write('A');
-                    else if (objTrader.ClientViewAT == null || objTrader.ClientViewAT == "")
+                    else
                         BWData.Write('N');
 
                     // HEX conversion for flagsRegimes
@@ -794,18 +796,20 @@ namespace CommonFrontEnd.ViewModel.Admin
             catch (IOException ex)
             {
                 ExceptionUtility.LogError(ex, -1, "");
+                throw;
             }
             catch (Exception ex)
             {
                 ExceptionUtility.LogError(ex, -1, "");
+                throw;
             }
             finally
             {
                 fileStream?.Close();
                 BWData?.Close();
             }
-            // This message is shown after the finally block, so it also appears when an exception
-            // was logged and the file is incomplete.
+            // This message is shown after the finally block, only when no exception was raised
+            // while writing the file.
             MessageBox.Show("Data Generated Successfully", "File generated", MessageBoxButton.OK);
         }
 

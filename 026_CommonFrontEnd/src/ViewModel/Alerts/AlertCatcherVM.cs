@@ -49,6 +49,7 @@ namespace CommonFrontEnd.ViewModel.Alerts
         /// </summary>
         public static int MaxAlertRecord = 5000;
         private static Queue<AlertCatcherModel> q;
+        private static readonly object qLock = new object();
         private static StreamWriter sw = null;
         public static bool AlertHistoryTimerStart = true;
         private string _SelectedScripId;
@@ -731,7 +732,8 @@ namespace CommonFrontEnd.ViewModel.Alerts
                     // alerts and the plain large-volume case never reach the file. The queue is
                     // drained by the history timer, so entries wait up to two minutes before being
                     // written.
-                    q.Enqueue(objalertmodel2);
+                    lock (qLock)
+                        q.Enqueue(objalertmodel2);
 
                     break;
                 #endregion
@@ -768,7 +770,7 @@ namespace CommonFrontEnd.ViewModel.Alerts
                         objAlertCatcherModelHighLow.TypeColor_HighLow = Resources.SellColor;
                         objAlertCatcherModelHighLow.LTPColor_HighLow = Resources.SellColor;
                         if (objAlertCatcherModelHighLow.Type == Resources.NEW_52W_LOW)
-                            BestFiveVM.FiftyTwoHighLowInfo(objAlertCatcherModelHighLow.SCode, objAlertCatcher.High, Resources.Fifty_Two_High);
+                            BestFiveVM.FiftyTwoHighLowInfo(objAlertCatcherModelHighLow.SCode, objAlertCatcher.Low, Resources.Fifty_Two_Low);
                         else
                             BestFiveVM.FiftyTwoHighLowInfo(objAlertCatcherModelHighLow.SCode, objAlertCatcher.Low, Resources.Fifty_Two_Low);
                     }
@@ -1028,6 +1030,10 @@ namespace CommonFrontEnd.ViewModel.Alerts
 
             try
             {
+                // Any writer and timer left by an earlier construction are drained and closed
+                // first, so the file can be read and reopened.
+                AlertHistorySave_MainwindowClose();
+
                 dirpath = new DirectoryInfo(Path.GetFullPath(Path.Combine(Environment.CurrentDirectory, Resources.AlertHistoryFolderName)));
 
                 if (!Directory.Exists(dirpath.ToString()))
@@ -1075,7 +1081,7 @@ namespace CommonFrontEnd.ViewModel.Alerts
                 sw.Flush();
 
                 // The queue and timer are recreated on every construction. Alerts queued before
-                // this and not yet written are no longer reachable.
+                // this were written when the previous writer was closed.
                 q = new Queue<AlertCatcherModel>();
                 AlertHistoryTimer = new System.Timers.Timer();
                 AlertHistoryTimer.Elapsed += AlertHistoryTimer_Elapsed;
@@ -1104,6 +1110,7 @@ namespace CommonFrontEnd.ViewModel.Alerts
         /// </summary>
         public void AlertHistoryTimer_Elapsed(object sender, System.Timers.ElapsedEventArgs e)
         {
+            lock (qLock)
             if (q != null && sw != null)
             {
                 long j = 0;
@@ -1153,6 +1160,7 @@ namespace CommonFrontEnd.ViewModel.Alerts
                     AlertHistoryTimer.Stop();
                 }
 
+                lock (qLock)
                 if (q != null && sw != null)
                 {
                     long j = 0;
@@ -1287,9 +1295,9 @@ namespace CommonFrontEnd.ViewModel.Alerts
             {
 
 
-                string _action = GridLinesVisibility;
+                string _action = GridLinesVisibility_HighLow;
                 CommonFunctions.EnableDisableGridLine(_OAlertCatcher.dgridHighLow, ref _action);
-                GridLinesVisibility = _action;
+                GridLinesVisibility_HighLow = _action;
                 System.Windows.Controls.MenuItem gridlineitem = _OAlertCatcher.FindName(Resources.MenuHighLowGridLines) as System.Windows.Controls.MenuItem;
                 gridlineitem.Header = _action;
 

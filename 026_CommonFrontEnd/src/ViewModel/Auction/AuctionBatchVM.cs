@@ -760,7 +760,7 @@ namespace CommonFrontEnd.ViewModel.Auction
 
                 // A reply code of zero counts as accepted. The row is marked for deletion, and
                 // RemoveCommonFunction drops it once the whole queue has been answered.
-                if (index != -1 && ordeModel.ReplyCode_s == 0)
+                if (index != -1 && index < AutionBatchCollection.Count && ordeModel.ReplyCode_s == 0)
                 {
                     AutionBatchCollection[index].BatchDelStatus = true;
                     AutionBatchCollection[index].AucBatchReply = ordeModel.ReplyText_ca;
@@ -768,7 +768,8 @@ namespace CommonFrontEnd.ViewModel.Auction
                 }
                 else
                 {
-                    AutionBatchCollection[index].AucBatchReply = ordeModel.ReplyText_ca;
+                    if (index >= 0 && index < AutionBatchCollection.Count)
+                        AutionBatchCollection[index].AucBatchReply = ordeModel.ReplyText_ca;
                     Replytext = string.Empty;
                 }
 
@@ -1810,10 +1811,9 @@ namespace CommonFrontEnd.ViewModel.Auction
                                 string Segment = Enumerations.Segment.Equity.ToString();
                                 int decimalPoint = CommonFunctions.GetDecimal(order.ScripCode_l, "Equity", Segment);
 
-                                // New files get the integer rate in hundredths, for example 1250
-                                // for 12.50.
+                                // New files get the rate string, for example "12.50".
                                 file.WriteLine(order.ScripCode_l.ToString() + Constants.AssignBatchString + order.OfferQty_l.ToString()
-                                    + Constants.AssignBatchString + order.OfferRate_l.ToString()
+                                    + Constants.AssignBatchString + order.OfferRate_s
                                     + Constants.AssignBatchString + order.ClientId_ca + Constants.AssignBatchString);
 
 
@@ -2101,6 +2101,9 @@ namespace CommonFrontEnd.ViewModel.Auction
                             return;
                         }
 
+                        ExceptionUtility.LogError(ex1, -1, "");
+                        System.Windows.MessageBox.Show(ex1.Message, Constants.BatchOrderlogMsg4, MessageBoxButton.OK, MessageBoxImage.Asterisk);
+                        EnableDisableBatchOrderButtons(true);
                         return;
                     }
 

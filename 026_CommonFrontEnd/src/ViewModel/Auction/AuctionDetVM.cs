@@ -356,6 +356,7 @@ namespace CommonFrontEnd.ViewModel.Auction
                     }
                 }
 
+                syncContext.Send(new System.Threading.SendOrPostCallback(obj => AucDetdetails.Clear()), null);
                 for (i = 0; i < 5; i++)
                 {
                     // Each of the five slots comes from the broadcast's best cut-off rates, index

@@ -589,7 +589,7 @@ namespace CommonFrontEnd.ViewModel.Auction
                     auctionOrder.ScreenId = 15;
                     auctionOrder.NoticeNo_ca = UtilityAuctionDetails.GetInstance.AuctionNoticeNo;
                     auctionOrder.DelvType_ca = string.IsNullOrEmpty(MainWindowVM.AuctionOrderMemory[value1.OrderKey].DelvType_ca) ? t.Args(typeof(b).TypeHandle, 1113416367) : MainWindowVM.AuctionOrderMemory[value1.OrderKey].DelvType_ca;
-                    auctionOrder.ClientId_ca = value1.ClientId; //Client Id clientid
+                    auctionOrder.ClientId_ca = tmpClientId; //Client Id clientid
                     auctionOrder.ScripName_ca = MainWindowVM.AuctionOrderMemory[value1.OrderKey].ScripName_ca;
 
                     msg = string.Empty;

@@ -485,6 +485,7 @@ namespace CommonFrontEnd.ViewModel.Auction
             catch (Exception ex)
             {
                 ExceptionUtility.LogError(ex, -1, StringConstants.DefaultValue);
+                addbuttonenable = true;
             }
         }
 

@@ -470,7 +470,7 @@ namespace CommonFrontEnd.ViewModel.Auction
                     foreach (Auction_Pending_Model item in AuctionPendingCollection)
                     {
                         sw.WriteLine(item.ScripId + "\t" + item.Rate_l + "\t" +
-                          item.OfferQuantity + "\t" + item.ExecQty_l + "\t" + item.Deviation + "\t" + item.Client + "\t" + item.Time.ToString("HH:mm:ss:fff") + "\t" + item.Id + "\t" + item.Filler_s?.ToUpper());
+                          item.OfferQuantity + "\t" + item.ExecQty_l + "\t" + item.CutOff + "\t" + item.Client + "\t" + item.Time.ToString("HH:mm:ss:fff") + "\t" + item.Id + "\t" + item.Filler_s?.ToUpper());
                     }
 
                     MessageBox.Show(LS.ExportedOfferTo + saveFileDialog1.FileName.ToString(), LS.MW_InformationBox, MessageBoxButton.OK);

@@ -251,7 +251,7 @@ namespace CommonFrontEnd.ViewModel.Auction
                     else
                         tr.ExeQtyInInteger = Convert.ToInt64(item.ExeQty);
                     // The raw rate is in paise and is shown as rupees with two decimals.
-                    tr.Rate = CommonFunctions.PaiseToRuppeConvertor(Convert.ToInt64(item.Rate), 2);
+                    tr.Rate = CommonFunctions.PaiseToRuppeConvertor(Convert.ToInt64(tr.RateInInteger), 2);
                     tr.Client = item.Client;
                     tr.OfferId = item.OfferId;
                     tr.AucNo = item.AuctionNo_s;
@@ -302,7 +302,7 @@ namespace CommonFrontEnd.ViewModel.Auction
                 }
                 else
                     tr.ExeQtyInInteger = Convert.ToInt64(o_res_dtl.ExeQty);
-                tr.Rate = CommonFunctions.PaiseToRuppeConvertor(Convert.ToInt64(o_res_dtl.Rate), 2);
+                tr.Rate = CommonFunctions.PaiseToRuppeConvertor(Convert.ToInt64(tr.RateInInteger), 2);
                 tr.Client = o_res_dtl.Client;
                 tr.OfferId = o_res_dtl.OfferId;
                 tr.NoticeNo = o_res_dtl.NoticeNo;

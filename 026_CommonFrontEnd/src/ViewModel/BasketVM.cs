@@ -259,7 +259,7 @@ namespace CommonFrontEnd.ViewModel
             FieldNames.Add(LangTags.MemberId);
             // Select never returns null, so the null check below does not guard against an unknown
             // name. An empty result makes drs[0] throw.
-            DataRow[] drs = BKTList.Select(LangTags.BktNameFilter + strBasketNm + LangTags.DESCEND);
+            DataRow[] drs = BKTList.Select(LangTags.BktNameFilter + strBasketNm.Replace("'", "''") + LangTags.DESCEND);
             if (drs == null) return;
             // Column 1 of a basket row is the member id and column 5 is the flags value, both sent
             // back with detail requests.
@@ -414,7 +414,7 @@ namespace CommonFrontEnd.ViewModel
                 DataRow[] foundRows = null;
                 if (BKTList != null && BKTList.Rows.Count > 0)
                 {
-                    foundRows = BKTList.Select(LangTags.BktNameFilter + strBktName + LangTags.DESCEND);
+                    foundRows = BKTList.Select(LangTags.BktNameFilter + strBktName.Replace("'", "''") + LangTags.DESCEND);
                 }
 
                 // In create mode, a name already in BKTList is rejected, and so is a blank name.
@@ -495,7 +495,7 @@ namespace CommonFrontEnd.ViewModel
                 DataRow[] foundRows = null;
                 if (BKTList != null && BKTList.Rows.Count > 0)
                 {
-                    foundRows = BKTList.Select(LangTags.BktNameFilter + strBktName + LangTags.DESCEND);
+                    foundRows = BKTList.Select(LangTags.BktNameFilter + strBktName.Replace("'", "''") + LangTags.DESCEND);
                 }
 
                 // Update mode needs the basket name typed or selected to exist in BKTList.
@@ -511,8 +511,8 @@ namespace CommonFrontEnd.ViewModel
                     VMBktIdSelectionChngd = strBktName;
                 FieldNames.Add(LangTags.BranchId); FieldValues.Add(ULD.UserId.ToString());
                 FieldNames.Add(LangTags.MemberId);
-                DataRow[] drs = BKTList.Select(LangTags.BktNameFilter + VMBktIdSelectionChngd + LangTags.DESCEND);
-                if (drs == null) return;
+                DataRow[] drs = BKTList.Select(LangTags.BktNameFilter + VMBktIdSelectionChngd.Replace("'", "''") + LangTags.DESCEND);
+                if (drs == null || drs.Length == 0) return;
                 string mbrId = (string)drs[0].ItemArray[1];
                 FieldValues.Add(mbrId);
                 FieldNames.Add(LangTags.TraderId); FieldValues.Add(LangTags.Yes);
@@ -732,7 +732,7 @@ namespace CommonFrontEnd.ViewModel
                 {
                     FieldNames.Add(LangTags.BranchId); FieldValues.Add(ULD.UserId.ToString());
                     FieldNames.Add(LangTags.MemberId);
-                    DataRow[] drs = BKTList.Select(LangTags.BktNameFilter + VMBktIdSelectionChngd + LangTags.DESCEND);
+                    DataRow[] drs = BKTList.Select(LangTags.BktNameFilter + VMBktIdSelectionChngd.Replace("'", "''") + LangTags.DESCEND);
                     if (drs == null) return;
                     string mbrId = (string)drs[0].ItemArray[1];
                     FieldValues.Add(mbrId);
@@ -831,7 +831,7 @@ namespace CommonFrontEnd.ViewModel
                 string strBktName = cmbBasketId.Text.Trim();
                 if (strBktName != LangTags.BLANK)
                 {
-                    if (BKTList != null && BKTList.Rows.Count > 0) foundRows = BKTList.Select(LangTags.BktNameFilter + strBktName + LangTags.DESCEND);
+                    if (BKTList != null && BKTList.Rows.Count > 0) foundRows = BKTList.Select(LangTags.BktNameFilter + strBktName.Replace("'", "''") + LangTags.DESCEND);
                 }
 
                 if ((foundRows != null && foundRows.Length == 0) || strBktName.Trim() == LangTags.BLANK || (BKTList != null && BKTList.Rows.Count == 0))
@@ -880,7 +880,7 @@ namespace CommonFrontEnd.ViewModel
                     {
                         FieldNames.Add(LangTags.BranchId); FieldValues.Add(ULD.UserId.ToString());
                         FieldNames.Add(LangTags.MemberId);
-                        DataRow[] drs = BKTList.Select(LangTags.BktNameFilter + VMBktIdSelectionChngd + LangTags.DESCEND);
+                        DataRow[] drs = BKTList.Select(LangTags.BktNameFilter + VMBktIdSelectionChngd.Replace("'", "''") + LangTags.DESCEND);
                         string mbrId = (string)drs[0].ItemArray[1];
                         FieldValues.Add(mbrId);
                         FieldNames.Add(LangTags.TraderId); FieldValues.Add(LangTags.Yes);
@@ -1155,7 +1155,7 @@ namespace CommonFrontEnd.ViewModel
                         string[] strfldnames = recordHelper.getRecord(1).ToArray();
                         foreach (string fld in strfldnames)
                         {
-                            if (fld.Trim() != LangTags.BLANK)
+                            if (fld.Trim() != LangTags.BLANK && !objBasketList.Columns.Contains(fld.Trim()))
                             {
                                 objBasketList.Columns.Add(fld.Trim(), Type.GetType("System.String"));
                             }
@@ -1197,7 +1197,13 @@ namespace CommonFrontEnd.ViewModel
                         BKTList = objBasketList;
                         if (recordHelper.getRecord(2).Length != 0)
                         {
-                            objBasketList.Rows.Add(recordHelper.getRecord(2));
+                            string[] tpstrFlds = recordHelper.getRecord(2).ToArray();
+                            if (tpstrFlds.Length == 5 && objBasketList.Columns.Count > 5)
+                            {
+                                Array.Resize(ref tpstrFlds, 6);
+                                tpstrFlds[5] = LangTags.Yes;
+                            }
+                            objBasketList.Rows.Add(tpstrFlds);
                         }
                         BKTList = objBasketList;
                     }

@@ -174,9 +174,8 @@ namespace CommonFrontEnd.ViewModel
 				{
 					_VMProdSelectionChngd = value;
 					OnProdSelectionChange(value);
-					// The raised name is not the property name, so bindings on
-					// VMProdIdSelectionChngd are not refreshed by it.
-					NotifyPropertyChanged("VMVMProdIdSelectionChngd");
+					// Bindings on VMProdIdSelectionChngd are refreshed by this notification.
+					NotifyPropertyChanged("VMProdIdSelectionChngd");
 				}
 				else if (value == null)_VMProdSelectionChngd = value;
 			}
@@ -314,8 +313,8 @@ namespace CommonFrontEnd.ViewModel
                     objCBM.UserId = loRecordParser.getField(2, 4);  // 4 - user_id
                     objCBM.USID = loRecordParser.getField(2, 5);  // 5 - US_ID
                     objCBM.RowState = "ACK";
-                    // Mode 0 only adds the row when its basket name or its US_ID is not yet in the
-                    // list.
+                    // Mode 0 only adds the row when no row in the list has both its basket name
+                    // and its US_ID.
                     AddClientBasketListInfo(0, objCBM, 0);
                 }
                 else if (lstrActionFlag.Trim() == CommonConstants.C_FAIL)
@@ -334,7 +333,7 @@ namespace CommonFrontEnd.ViewModel
                 else if (lstrActionFlag.Trim() == UtilitiesHelper.LIST)
                 {
                     // Two records or fewer means no baskets, and BKTList becomes null, which later
-                    // Select calls on it do not expect.
+                    // basket lookups treat as no match.
                     if (liTotalRecds <= 2)
                     {
                         BKTList = null;
@@ -385,8 +384,8 @@ namespace CommonFrontEnd.ViewModel
                         objCBM.UserId = loRecordParser.getField(liCntr, 4);  // 4 - user_id
                         objCBM.USID = loRecordParser.getField(liCntr, 5);  // 5 - US_ID
                         objCBM.RowState = "ACK";
-                        // Mode 5 takes the add branch, so a row is skipped only when both its
-                        // basket name and US_ID already appear.
+                        // Mode 5 takes the add branch, so a row is skipped only when one row
+                        // already has both its basket name and US_ID.
                         AddClientBasketListInfo(0, objCBM, 5);
                     }
                 }
@@ -426,7 +425,7 @@ namespace CommonFrontEnd.ViewModel
                             qrg[0].BasketName0 = cbml.BasketName0;
                         }
                     }
-                    else if (!objClientBktList.Any(i => i.BasketName0 == cbml.BasketName0) || !objClientBktList.Any(i => i.USID0 == cbml.USID0))
+                    else if (!objClientBktList.Any(i => i.BasketName0 == cbml.BasketName0 && i.USID0 == cbml.USID0))
                     {
                         objClientBktList.Add(cbml);
                     }
@@ -472,7 +471,7 @@ namespace CommonFrontEnd.ViewModel
            oLstparam.Add("basket_name");
            if (strBasketname != UtilitiesHelper.EMPTY_STRING)
            {
-               DataRow[] drBktId = BKTList.Select("BASKET_NAME = '" + strBasketname.Replace("'", "''") + "'");
+               DataRow[] drBktId = BKTList == null ? new DataRow[0] : BKTList.Select("BASKET_NAME = '" + strBasketname.Replace("'", "''") + "'");
                // A basket name not in BKTList stops the refresh with no request sent.
                if (drBktId.Length == 0) return;
                // Column 1 of the basket row is taken as the basket id.
@@ -526,7 +525,7 @@ namespace CommonFrontEnd.ViewModel
             oLstparam.Add("basket_name");
             // A null basket selection becomes an empty name, which matches no row and ends the
             // save with no request.
-            DataRow[] drBktId = BKTList.Select("BASKET_NAME = '" + (VMCBMNmSelectionChngd ?? string.Empty).Replace("'", "''") + "'");
+            DataRow[] drBktId = BKTList == null ? new DataRow[0] : BKTList.Select("BASKET_NAME = '" + (VMCBMNmSelectionChngd ?? string.Empty).Replace("'", "''") + "'");
             if (drBktId.Length == 0) return;
             string lstbktid = (string)drBktId[0].ItemArray[1];
             oLstvalue.Add(lstbktid);
@@ -673,7 +672,7 @@ namespace CommonFrontEnd.ViewModel
             oLstparam.Add("US_ID");
             oLstvalue.Add(strClientId);
             oLstparam.Add("basket_name");
-            DataRow[] drBktId = BKTList.Select("BASKET_NAME = '" + (VMCBMNmSelectionChngd ?? string.Empty).Replace("'", "''") + "'");
+            DataRow[] drBktId = BKTList == null ? new DataRow[0] : BKTList.Select("BASKET_NAME = '" + (VMCBMNmSelectionChngd ?? string.Empty).Replace("'", "''") + "'");
             if (drBktId.Length == 0) return;
             string lstbktid = (string)drBktId[0].ItemArray[1];
             oLstvalue.Add(lstbktid);

@@ -226,7 +226,7 @@ namespace CommonFrontEnd.ViewModel
 
         /// <summary>
         /// The backing field is static, so every instance shares one screen list. ReadScreenNames
-        /// appends to it and never clears it.
+        /// clears it and then appends to it.
         /// </summary>
         private static ObservableCollection<string> _objScreenList;
 
@@ -509,6 +509,11 @@ namespace CommonFrontEnd.ViewModel
                 {
                     objScreenList = new ObservableCollection<string>();
                 }
+                else
+                {
+                    objScreenList.Clear();
+                }
+                objhScreenHash.Clear();
 
                 srScreen = new StreamReader(System.Windows.Forms.Application.StartupPath + IGRCommonStrings.COLUMN_PROFILE_SINGLE_SELECTION_SCREENS_FILE);
                 lstrLine = srScreen.ReadLine();

@@ -1003,18 +1003,18 @@ namespace CommonFrontEnd.ViewModel.ConsolidatedMBP
                 string[] strRequestValue = new string[6];
                 if (pstrKey != null)
                 {
-                    // The request takes the key parts in reverse order. A key "A^B^C" sends token
-                    // C, exchange B and market A.
+                    // The request takes the key parts in key order. A key "A^B^C" sends token
+                    // A, exchange B and market C.
                     string[] arrKEY = pstrKey.Split('^');
 
                     strRequest[0] = "token~";
-                    strRequestValue[0] = arrKEY[2];
+                    strRequestValue[0] = arrKEY[0];
 
                     strRequest[1] = "exchangeId~";
                     strRequestValue[1] = arrKEY[1];
 
                     strRequest[2] = "marketId~";
-                    strRequestValue[2] = arrKEY[0];
+                    strRequestValue[2] = arrKEY[2];
 
                     strRequest[3] = "depth~";
                     // A depth of -1 is sent as is, with no depth chosen by this class.
@@ -1048,7 +1048,7 @@ namespace CommonFrontEnd.ViewModel.ConsolidatedMBP
                 // Field (0,0) of the response decides the branch. On one branch the record is
                 // loaded into the ladders and subscriptions are switched. On the other, field
                 // (0,1) is shown to the user as a warning.
-                if (recordHelper.getField(0, 0) == "ERROR IN SERVLET")
+                if (recordHelper.getField(0, 0) != "ERROR IN SERVLET")
                 {
                     this.UpdateDataToControlsFromServer(recordHelper);
                     this.SendMessage();
@@ -2038,7 +2038,7 @@ namespace CommonFrontEnd.ViewModel.ConsolidatedMBP
                     .Union(
                     this.ObjAllBidsCollectionNSE.FindAll(x => (x.BidOrd != null && x.BidQty != null))
                     )
-                    .OrderByDescending(row => row.BidPrice)
+                    .OrderByDescending(row => PriceForSort(row.BidPrice))
                     .ThenByDescending(row => row.BidQty)
                     .Take(this.intRequiredDepth)
                     );
@@ -2051,7 +2051,7 @@ namespace CommonFrontEnd.ViewModel.ConsolidatedMBP
                     .Union(
                     this.ObjAllAsksCollectionNSE.FindAll(x => (x.AskOrd != null && x.AskQty != null))
                     )
-                    .OrderBy(row => row.AskPrice)
+                    .OrderBy(row => PriceForSort(row.AskPrice))
                     .ThenByDescending(row => row.AskQty)
                     .Take(this.intRequiredDepth)
                     );
@@ -2074,6 +2074,17 @@ namespace CommonFrontEnd.ViewModel.ConsolidatedMBP
             {
                 Logger.WriteLog("Exception ON ConsolidatedMBP: ShowFinalData" + ex.StackTrace + ex.Message);
             }
+        }
+
+        /// <summary>
+        /// Returns the numeric value of a ladder price for ordering
+        /// </summary>
+        /// <param name="pstrPrice">price text</param>
+        /// <returns>numeric price, or 0 when the text is not a number</returns>
+        private static double PriceForSort(string pstrPrice)
+        {
+            double ldblPrice;
+            return double.TryParse(pstrPrice, out ldblPrice) ? ldblPrice : 0;
         }
 
         /// <summary>
@@ -2297,12 +2308,12 @@ namespace CommonFrontEnd.ViewModel.ConsolidatedMBP
                                     // The value returned by GetScript is cast to ContractBase
                                     // without a null check. If no contract matches, the cast or
                                     // the Id access throws and the catch below logs it.
-                                    this.SetKey(MarketWatch.Exchange_ZALVITRO, ApplicationConstants.DATEFMT_FOR_SEARCH, ((ContractBase)objtemp).Id.ToString());
+                                    this.SetKey(MarketWatch.Exchange_ZALVITRO, BowConstants.MKT_CURRENCY_VALUE, ((ContractBase)objtemp).Id.ToString());
                                 }
                                 else if (this.SelectedExchange == BowConstants.EX_NSE)
                                 {
                                     IScript objtemp = this.mobjUtilityScript.GetScript(BowConstants.EX_NSE_VALUE, Convert.ToInt32(mobjUtilityEMS.GetMarketId(this.SelectedMarket)), this.DerContractSelector.objDervControlVM.VMselectedOption, this.DerContractSelector.objDervControlVM.InstNmChngd, this.mobjUtilityScript.GetLongExpiryDateForScript(2, this.DerContractSelector.objDervControlVM.ExpDateSelected, ApplicationConstants.DATEFMT_FOR_SEARCH), (this.DerContractSelector.objDervControlVM.StrikePrcSelected == ApplicationConstants.N_A ? this.DerContractSelector.objDervControlVM.StrikePrcSelected : (Convert.ToDouble(this.DerContractSelector.objDervControlVM.StrikePrcSelected) * 10000).ToString()), this.DerContractSelector.objDervControlVM.VMOptionTypeSelected);
-                                    this.SetKey(MarketWatch.Exchange_NSE, ApplicationConstants.DATEFMT_FOR_SEARCH, ((ContractBase)objtemp).Id.ToString());
+                                    this.SetKey(MarketWatch.Exchange_NSE, BowConstants.MKT_CURRENCY_VALUE, ((ContractBase)objtemp).Id.ToString());
                                 }
                             }
 

@@ -141,9 +141,11 @@ namespace CommonFrontEnd.ViewModel
 			var directoryName = new DirectoryInfo(Path.GetFullPath(Path.Combine(SocketData.GETInstance.CurrentDirectory, b.wn.Data_ini())));
 			thefolder = directoryName.ToString();
 			// Swaps the data folder name in the full path for the per-member, per-trader folder,
-			// so each login keeps its own settings file. Replace changes every occurrence of that
-			// text in the path, not only the last segment.
-			thefolder = thefolder.Replace(b.wn.Data(), dirName);
+			// so each login keeps its own settings file. Only the last occurrence of that text in
+			// the path is changed.
+			int dataIndex = thefolder.LastIndexOf(b.wn.Data(), StringComparison.Ordinal);
+			if (dataIndex >= 0)
+				thefolder = thefolder.Remove(dataIndex, b.wn.Data().Length).Insert(dataIndex, dirName);
 			IniParser LoadSettings = new IniParser(thefolder.ToString());
 
 			// An already open prompt is reused instead of creating a second one.
@@ -151,6 +153,7 @@ namespace CommonFrontEnd.ViewModel
 
 			if (window != null)
 			{
+				yesnomsg = message;
 				window.Focus();
 				CommonFunctions.GetWindowsLocation(window);
 				// ShowDialog blocks, so the settings write below runs only once the window has
@@ -170,8 +173,7 @@ namespace CommonFrontEnd.ViewModel
 			else
 			{
 				window = new ConversionMessageBox();
-				// The message text is set only when a new window is created. A reused window keeps
-				// the text it was last given.
+				// The message text is set for a new window as well as for a reused one.
 				yesnomsg = message;
 				window.Focus();
 				window.Activate();

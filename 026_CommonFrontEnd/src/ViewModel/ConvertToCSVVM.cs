@@ -399,7 +399,6 @@ namespace CommonFrontEnd.ViewModel
                                     // Answering Yes overwrites it.
                                     if (System.Windows.MessageBox.Show(yesnomsg, b.wn.Create_CSV_File_Dialog(), MessageBoxButton.YesNo, MessageBoxImage.Question) == MessageBoxResult.No)
                                     {
-                                        File.Delete(el.FileName);
                                         DupCount += 1;
                                     }
                                     else
@@ -414,7 +413,7 @@ namespace CommonFrontEnd.ViewModel
                                 else
                                 {
                                     File.WriteAllText(directoryToSaveFiles.ToString() + el.FileName + b.wn.Dot_csv(), finalFileContent.ToString().Trim());
-                                    FailedCount += 1;
+                                    SuccesCount += 1;
                                 }
                             }
                         }
@@ -433,8 +432,8 @@ namespace CommonFrontEnd.ViewModel
                     }
                     if (SuccesCount > 0 || DupCount > 0)
                     {
-                        if (Math.Abs(SelectedCount + SuccesCount - DupCount) > 0)
-                            System.Windows.MessageBox.Show(Math.Abs(SelectedCount - DupCount).ToString() + b.wn._files_where_not_saved(), b.wn.PROCESS_STATUS());
+                        if (SelectedCount - SuccesCount - DupCount > 0)
+                            System.Windows.MessageBox.Show((SelectedCount - SuccesCount - DupCount).ToString() + b.wn._files_where_not_saved(), b.wn.PROCESS_STATUS());
                     }
 
                     else

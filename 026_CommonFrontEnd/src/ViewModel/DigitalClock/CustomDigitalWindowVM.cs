@@ -107,12 +107,12 @@ namespace CommonFrontEnd.ViewModel.DigitalClock
                     }
                     else
                     {
-                        if ((CustomTodaysTime.Hour != 16) && ((CustomTodaysTime.Minute == 0)|| (CustomTodaysTime.Minute == 30)) && (CustomTodaysTime.Second == 0))
+                        if (((CustomTodaysTime.Hour != 16) || (CustomTodaysTime.Minute == 30)) && ((CustomTodaysTime.Minute == 0)|| (CustomTodaysTime.Minute == 30)) && (CustomTodaysTime.Second == 0))
                         {
                             InstitutionParentSplitInstructionViewModel.GetInstance.SFTPForParentBatch();
                             InstitutionParentSplitInstructionViewModel.GetInstance.FourPMCreateAllocationReportForParentBatch(true);
                         }
-                        else if ((CustomTodaysTime.Hour == 16) && ((CustomTodaysTime.Minute == 0)|| (CustomTodaysTime.Minute == 30)) && (CustomTodaysTime.Second == 0))
+                        else if ((CustomTodaysTime.Hour == 16) && (CustomTodaysTime.Minute == 0) && (CustomTodaysTime.Second == 0))
                         {
                             InstitutionParentSplitInstructionViewModel.GetInstance.FourPMCreateFileForParentInstBatch(1);
                         }

@@ -208,7 +208,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                 {
                     // false overwrites any existing file. The text is written as UTF-8.
                     sw = new StreamWriter(sfd.FileName, false, Encoding.UTF8);
-                    sw.Write(", MemberId, MemberName, DealerTraderId, DealerName, ShortName");
+                    sw.Write("ShortName, MemberId, MemberName, DealerTraderId, DealerName, Group");
                     sw.Write(sw.NewLine);
                     foreach (var item in AvailableTraderList)
                     {

@@ -660,6 +660,11 @@ namespace CommonFrontEnd.ViewModel.Institution
                         ExceptionUtility.LogError(ex, -1, Enumerations.AllocationReport.ToString());
                         System.Windows.MessageBox.Show(Enumerations.ExportMsg.ToString(), Enumerations.Error.ToString(), MessageBoxButton.OK, MessageBoxImage.Error);
                     }
+                    catch (UnauthorizedAccessException ex)
+                    {
+                        ExceptionUtility.LogError(ex, -1, Enumerations.AllocationReport.ToString());
+                        System.Windows.MessageBox.Show(Enumerations.ExportMsg.ToString(), Enumerations.Error.ToString(), MessageBoxButton.OK, MessageBoxImage.Error);
+                    }
                     finally
                     {
                         // Flushes and then closes the file, so buffered rows reach the disk even
@@ -799,15 +804,15 @@ namespace CommonFrontEnd.ViewModel.Institution
                 if (!string.IsNullOrEmpty(SplitIDFilterTxt))
                     PndFltsplitId = Convert.ToInt32(SplitIDFilterTxt);
                 if (!string.IsNullOrEmpty(TraderNameFilterTxt))
-                    PndFlttraderName = TraderNameFilterTxt;
+                    PndFlttraderName = TraderNameFilterTxt.Trim().ToUpper();
                 if (!string.IsNullOrEmpty(MemberNameFilterTxt))
-                    Pndfltmembername = MemberNameFilterTxt;
+                    Pndfltmembername = MemberNameFilterTxt.Trim().ToUpper();
                 if (!string.IsNullOrEmpty(SchemeNameFilterTxt))
-                    PndFltschemeName = SchemeNameFilterTxt;
+                    PndFltschemeName = SchemeNameFilterTxt.Trim().ToUpper();
                 if (!string.IsNullOrEmpty(InstUserNameFilterTxt))
-                    PndFltinstuserName = InstUserNameFilterTxt;
+                    PndFltinstuserName = InstUserNameFilterTxt.Trim().ToUpper();
                 if (!string.IsNullOrEmpty(DealerNameFilterTxt))
-                    PndFltdealerName = DealerNameFilterTxt;
+                    PndFltdealerName = DealerNameFilterTxt.Trim().ToUpper();
 
                 if (ParentID == true)
                 {
@@ -821,21 +826,23 @@ namespace CommonFrontEnd.ViewModel.Institution
                     {
                         AllocationReportModel a = new AllocationReportModel();
                         a.ParentInstructionID = item.ParentInstructionID;
-                        // This indexes ParentInstructionMemory directly, without the ContainsKey
-                        // check used in UpdateDatagrid. A missing parent ID throws, and the catch
-                        // below logs it.
-                        a.ParentQuantity = MainWindowVM.GetInstance.ParentInstructionMemory[item.ParentInstructionID].Quantity;
-                        a.ParentTradedQuantity = MainWindowVM.GetInstance.ParentInstructionMemory[item.ParentInstructionID].TradedQuantity;
+                        // As in UpdateDatagrid, a parent ID missing from ParentInstructionMemory
+                        // leaves the row with the model's default quantities, side and scrip.
+                        if (MainWindowVM.GetInstance.ParentInstructionMemory.ContainsKey(item.ParentInstructionID))
+                        {
+                            a.ParentQuantity = MainWindowVM.GetInstance.ParentInstructionMemory[item.ParentInstructionID].Quantity;
+                            a.ParentTradedQuantity = MainWindowVM.GetInstance.ParentInstructionMemory[item.ParentInstructionID].TradedQuantity;
+                            a.BuySell = MainWindowVM.GetInstance.ParentInstructionMemory[item.ParentInstructionID].BuyOrSell;
+                            a.ScripId = MainWindowVM.GetInstance.ParentInstructionMemory[item.ParentInstructionID].ScripID;
+                        }
                         a.AllocationQuantity = item.AbsoluteQuantity;
                         a.SchemeName = item.SchemeName;
-                        a.BuySell = MainWindowVM.GetInstance.ParentInstructionMemory[item.ParentInstructionID].BuyOrSell;
-                        a.ScripId = MainWindowVM.GetInstance.ParentInstructionMemory[item.ParentInstructionID].ScripID;
                         a.SplitTotalAssignedQuantity = item.SchemewiseSplitAssignedQuantity.ToString();
                         PndFltInstruction.Add(a);
                     }
                     // An ID of 0 or an empty string means that filter is off. Each active filter
                     // must match, and the checks are combined with AND.
-                    IEnumerable<AllocationReportModel> PndFltlist = PndFltInstruction.OrderBy(o => o.SchemeName).Where(a => (PndFltScrip != string.Empty ? a.ScripId.Trim().ToUpper() == PndFltScrip : true) && (PndFltparentId != 0 ? a.ParentInstructionID == PndFltparentId : true) && (PndFltschemeName != string.Empty ? a.SchemeName.Trim().ToUpper() == PndFltschemeName : true));
+                    IEnumerable<AllocationReportModel> PndFltlist = PndFltInstruction.OrderBy(o => o.SchemeName).Where(a => (PndFltScrip != string.Empty ? a.ScripId?.Trim().ToUpper() == PndFltScrip : true) && (PndFltparentId != 0 ? a.ParentInstructionID == PndFltparentId : true) && (PndFltschemeName != string.Empty ? a.SchemeName.Trim().ToUpper() == PndFltschemeName : true));
                     AllocationReportList.Clear();
                     // A filter that matches nothing leaves the grid empty and shows no message.
                     if (PndFltlist != null && PndFltlist.Any())
@@ -912,7 +919,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                                 PndFltAllocation.Add(id);
                             }
                         }
-                        IEnumerable<AllocationReportModel> PndFltlist = PndFltAllocation.Where(a => (PndFltScrip != string.Empty ? a.ScripId.Trim().ToUpper() == PndFltScrip : true) && (PndFltsplitId != 0 ? a.SplitInstructionID == PndFltsplitId : true) && (PndFltschemeName != string.Empty ? a.SchemeName.Trim().ToUpper() == PndFltschemeName : true) && (PndFltinstuserName != string.Empty ? a.InstUserName.Trim().ToUpper() == PndFltinstuserName : true) && (PndFltdealerName != string.Empty ? a.DealerName.Trim().ToUpper() == PndFltdealerName : true));
+                        IEnumerable<AllocationReportModel> PndFltlist = PndFltAllocation.Where(a => (PndFltScrip != string.Empty ? a.ScripId?.Trim().ToUpper() == PndFltScrip : true) && (PndFltsplitId != 0 ? a.SplitInstructionID == PndFltsplitId : true) && (PndFltschemeName != string.Empty ? a.SchemeName.Trim().ToUpper() == PndFltschemeName : true) && (PndFltinstuserName != string.Empty ? a.InstUserName?.Trim().ToUpper() == PndFltinstuserName : true) && (PndFltdealerName != string.Empty ? a.DealerName?.Trim().ToUpper() == PndFltdealerName : true));
                         AllocationReportList.Clear();
                         if (PndFltlist != null && PndFltlist.Any())
                         {

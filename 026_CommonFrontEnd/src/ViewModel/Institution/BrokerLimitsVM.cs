@@ -91,9 +91,9 @@ namespace CommonFrontEnd.ViewModel.Institution
                     brokerEmpanelmentModel = new BrokerEmpanelmentModel();
                     brokerEmpanelmentModel.BrokerName = currentInst.Value.BrokerName;
                     brokerEmpanelmentModel.ValueLimit = currentInst.Value.ValueLimit;
-                    // Integer division by 10^7 truncates toward zero, e.g. 123456789 gives 12; a
-                    // value below 10^7 gives 0.
-                    long value = currentInst.Value.UtilizedLimit / (long)Math.Pow(10, 7);
+                    // Division by 10^7 keeps the fraction, e.g. 123456789 gives 12.3456789, which
+                    // is then rounded to two decimals.
+                    double value = currentInst.Value.UtilizedLimit / Math.Pow(10, 7);
                     // Non-positive results are shown as 0 rather than formatted.
                     brokerEmpanelmentModel.UtilizedLimitDetails = value > 0 ? Convert.ToDouble(CommonFunctions.FormatNumericStringInDecimalRetainingSignWithHalfUp((double)value, 2)) : 0;
                     // ValueLimit is scaled by 100 before the scaled used amount is subtracted,

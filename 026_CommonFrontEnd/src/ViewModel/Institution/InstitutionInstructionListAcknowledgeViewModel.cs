@@ -1188,12 +1188,12 @@ namespace CommonFrontEnd.ViewModel.Institution
 			{
 				if (acceptRejectInstructionList != null)
 				{
-					while (acceptRejectInstructionList?.Count > 0)
+					if (acceptRejectInstructionList?.Count > 0)
 					{
-						// Each pass advances the shared index to the next queued instruction, so
-						// the count in the reply message is how many have been handled so far. The
-						// loop keeps running until the list is cleared in the else branch, so a
-						// single call walks through every remaining queued item.
+						// Each call advances the shared index to the next queued instruction, so
+						// the count in the reply message is how many have been handled so far. A
+						// single call sends at most the next queued item, and the one after it
+						// goes out only when its own response arrives.
 						RemoveAcceptRejectInstructionIndexNo++;
 						if (status == InstructionStatus.Accepted && action == Constants.FlagD || status == InstructionStatus.Accepted && action == Constants.FlagA || status == InstructionStatus.Accepted && action == Constants.FlagM)
 						{

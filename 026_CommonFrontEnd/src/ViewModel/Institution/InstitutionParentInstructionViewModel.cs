@@ -957,6 +957,7 @@ namespace CommonFrontEnd.ViewModel.Institution
 
                 string zalvitroScripID = string.Empty;
                 long nseScripCode = 0;
+                long previousNSEScripcode = ParentNSEScripcode;
                 ParentNSEScripcode = 0;
                 _scripCode = CommonFunctions.GetScripCode(SelectedScripId, Exchange.ZALVITRO, Segment.Equity);
                 // Codes above 500000 are looked up as ZALVITRO codes. Any lower code is looked up with
@@ -981,11 +982,9 @@ namespace CommonFrontEnd.ViewModel.Institution
                 if (nseScripCode > 0 && zalvitroScripID != string.Empty && InstitutionManagementsViewModel.GETInstance.IsBowAllowed)
                 {
                     BowProcessor bowProcessor = new BowProcessor();
-                    // ParentNSEScripcode is reset to 0 a few lines earlier, so the old
-                    // subscription is never removed here.
-                    if (nseScripCode != ParentNSEScripcode && ParentNSEScripcode != 0)
+                    if (nseScripCode != previousNSEScripcode && previousNSEScripcode != 0)
                     {
-                        if (BowProcessor.objSubscribedScripList.ContainsKey((int)ParentNSEScripcode) && BowProcessor.NSESubCount < 100)
+                        if (BowProcessor.objSubscribedScripList.ContainsKey((int)previousNSEScripcode) && BowProcessor.NSESubCount < 100)
                         {
                             bowProcessor.ProcessBOWBroadcastRemoveTouchlineRequest(3);
                         }
@@ -1393,10 +1392,11 @@ namespace CommonFrontEnd.ViewModel.Institution
                             CommonFunctions.WriteIntoInstitueErrorLogFile(StaticStrings.InstituteParentInstructionVM, Title, errorDescription, errorException, errorInnerException, errorSource, ReplyMessage, parentInstructionId, splitInstructionId);
                             return;
                         }
-                        // The regex only matches numbers that are not all zeros. A value with a
-                        // decimal point matches the regex but fails Convert.ToInt64, so that
-                        // conversion throws.
-                        if (accountRegex.IsMatch(Account) && !(Convert.ToInt64(Account) > 0))
+                        // The regex only matches numbers that are not all zeros. An account of
+                        // digits, with or without a decimal point, must be a whole number above
+                        // zero; other accounts pass.
+                        long accountNumber;
+                        if (Account.All(c => char.IsDigit(c) || c == '.') && !(accountRegex.IsMatch(Account) && long.TryParse(Account, out accountNumber)))
                         {
                             ReplyMessage = StaticStrings.IsDigit;
                             institutionParentInstructionView?.txtAccount.Focus();
@@ -1629,10 +1629,9 @@ namespace CommonFrontEnd.ViewModel.Institution
                                 institutionParentInstructionModel.DisplayCreatedTraderBy = institutionParentInstructionModel1.DisplayCreatedTraderBy;
                                 institutionParentInstructionModel.DisplayUpdatedMemberBy = MainWindowVM.GetInstance.DealerMemory[loadedFundManagerIdentifier].ShortName;
                                 institutionParentInstructionModel.DisplayUpdatedTraderBy = MainWindowVM.GetInstance.DealerMemory[loadedFundManagerIdentifier].DealerName;
-                                // For a dealer modify, OnBehalfDealer is taken from the original
-                                // creator's display name, not from the stored OnBehalfDealer. The
-                                // chief dealer path below keeps the stored value instead.
-                                institutionParentInstructionModel.OnBehalfDealer = institutionParentInstructionModel1.DisplayCreatedTraderBy;
+                                // For a dealer modify, OnBehalfDealer keeps the stored value, as
+                                // the chief dealer path below does.
+                                institutionParentInstructionModel.OnBehalfDealer = institutionParentInstructionModel1.OnBehalfDealer;
                                 institutionParentInstructionModel.UserInstId = institutionParentInstructionModel1.UserInstId;
                             }
                         }
@@ -1816,7 +1815,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                 {
                     localDummyParentInstructionModel.Quantity = System.Convert.ToString(Convert.ToDouble(OldParentQuantity) - Convert.ToDouble(STPPendingQuantity));
                     IsParentInstructionSubmited = true;
-                    localDummyParentInstructionModel.PendingQuantity = StaticStrings.SplitOrderQuantityWords + STPPendingQuantity;
+                    localDummyParentInstructionModel.PendingQuantity = (-Convert.ToInt64(STPPendingQuantity)).ToString();
                     localDummyParentInstructionModel.InitiateFrom = 0;
                     localDummyParentInstructionModel.IsClone = true;
                     MemoryManager.DummyParentInstructionModel = localDummyParentInstructionModel;

@@ -33,7 +33,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                 // The open split-instruction window is looked up by type. If none is open, the
                 // cast gives null and the method ends in the catch block.
                 Window activeWin = (from Window w in Application.Current.Windows where w is InstitutionParentSplitInstructionView select w).FirstOrDefault();
-                dtgrdInstitutionParentSplitInstruction = (activeWin as InstitutionParentSplitInstructionView).dtgrdInstitutionParentSplitInstruction;
+                dtgrdInstitutionParentSplitInstruction = (activeWin as InstitutionParentSplitInstructionView).dtGrdInstitutionParentSplitInstructionDetails;
                 ObservableCollection<DataGridColumn> enumerator = dtgrdInstitutionParentSplitInstruction.Columns;
                 ObservableCollection<ColumnModel> columnMM = new ObservableCollection<ColumnModel>();
                 ObservableCollection<ColumnModel> columnMM1 = new ObservableCollection<ColumnModel>();
@@ -361,7 +361,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                     try
                     {
                         col = observableColumns
-                        .Where(column => ((column.Header == tll.HEADERNN_PRM)))
+                        .Where(column => ((column.Header?.ToString() == tll.HEADERNN_PRM)))
                         .FirstOrDefault();
                         // The text before the first bracket goes into the PDF caption list, in the
                         // same order as the header list on the next line, so the two lists stay
@@ -376,16 +376,15 @@ namespace CommonFrontEnd.ViewModel.Institution
                     if (col != null)
                     {
                         col.Visibility = Visibility.Visible;
-                        // DisplayIndex follows the reader's row order. count rises for every row
-                        // read, even when no grid column matches, so the indexes given to matched
-                        // columns may skip values.
+                        // DisplayIndex follows the reader's row order. count rises only when a
+                        // grid column matches, so matched columns take consecutive indexes.
                         col.DisplayIndex = count;
                         col.Width = (double)ColumnWidth;
+                        count++;
                     }
 
                     // Ordering of the rows comes from the query, so the saved order is rebuilt
                     // only if that query sorts by the stored priority or sequence.
-                    count++;
                 }
             }
             catch (Exception ex)

@@ -1071,6 +1071,8 @@ namespace CommonFrontEnd.ViewModel.Institution
 
 
 
+                SplitInstructionList.Clear();
+
                 LoadSplitInstructionListForSelectedParentInstruction(SelectedParentInstruction.ParentInstructionID);
 
 

@@ -70,10 +70,11 @@ namespace CommonFrontEnd.ViewModel.Institution
                 }
 
                 // Gate for deleting a split. The delete-reason window opens only when every test
-                // is true: the status is not New, FE or R, it is not Rejected with a blank AUD
+                // is true: the status is not New, AR, FE or R, it is not Rejected with a blank AUD
                 // flag, and it is not Accepted with a Delete flag. Any other split goes to the
                 // switch below, which names why the delete is refused.
                 if (SelectedSplitInstruction.InstructionStatus != InstructionStatus.New &&
+                    SelectedSplitInstruction.InstructionStatus != InstructionStatus.AR &&
                     (SelectedSplitInstruction.InstructionStatus != InstructionStatus.Rejected || SelectedSplitInstruction.AUDFlag != Constants.BlankSpace) &&
                     SelectedSplitInstruction.InstructionStatus != InstructionStatus.FE &&
                     (SelectedSplitInstruction.InstructionStatus != InstructionStatus.Accepted || SelectedSplitInstruction.AUDFlag != Constants.Delete) &&

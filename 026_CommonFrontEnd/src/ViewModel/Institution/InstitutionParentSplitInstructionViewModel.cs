@@ -1398,7 +1398,6 @@ namespace CommonFrontEnd.ViewModel.Institution
                                             // The task sees whatever is in the dictionary when it
                                             // runs, not the object read above.
                                             MainInstructionModel splitInstruction = MainWindowVM.GetInstance.SplitInstructionMemory[value];
-                                            OnRecallSplit(splitInstruction);
                                             // The flag is checked again inside the task because a
                                             // popup may have been opened between scheduling and
                                             // running. In that case the instruction is queued

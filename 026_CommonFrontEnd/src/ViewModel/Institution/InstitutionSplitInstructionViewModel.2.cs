@@ -163,6 +163,7 @@ namespace CommonFrontEnd.ViewModel.Institution
             LTPNSE = string.Empty;
             string ISIN; string NSEScripId = string.Empty;
 
+            long previousNSEScripcode = ParentSplitNSEScripcode;
             ParentSplitNSEScripcode = 0;
 
             if (!String.IsNullOrWhiteSpace(SelectedScripId))
@@ -196,11 +197,11 @@ namespace CommonFrontEnd.ViewModel.Institution
 
                         BowProcessor bowProcessor = new BowProcessor();
                         //Check and request touchline for the previous scrip
-                        if ((NSEScripcode != ParentSplitNSEScripcode) && ParentSplitNSEScripcode != 0)
+                        if ((NSEScripcode != previousNSEScripcode) && previousNSEScripcode != 0)
                         {
                             // The remove request runs only while the scrip is still subscribed and
                             // fewer than 100 NSE subscriptions are active.
-                            if (BowProcessor.objSubscribedScripList.ContainsKey((int)ParentSplitNSEScripcode) && BowProcessor.NSESubCount < 100)
+                            if (BowProcessor.objSubscribedScripList.ContainsKey((int)previousNSEScripcode) && BowProcessor.NSESubCount < 100)
                             bowProcessor.ProcessBOWBroadcastRemoveTouchlineRequest(4);
                         }
 

@@ -513,6 +513,8 @@ namespace CommonFrontEnd.ViewModel.Institution
                 {
                     normalSplitInstructionModels.Clear();
                 }
+                InstitutionInstructionWindowVM.sliceSplitLists.Clear();
+                InstitutionInstructionWindowVM.GetInstance.ParentQuickSplitEnable = true;
             }
         }
         /// <summary>

@@ -100,9 +100,8 @@ namespace CommonFrontEnd.ViewModel.Institution
                             if (isNEW == b.wn.싁쌉())
                             {
                                 // A modification of a split that is no longer active is refused.
-                                // This looks up InstructionMemory directly, so the ID must be
-                                // present there.
-                                if (!MainWindowVM.GetInstance.InstructionMemory[SplitLatestInstructionID].IsInstructionActive)
+                                // The check applies only when the ID is present in InstructionMemory.
+                                if (MainWindowVM.GetInstance.InstructionMemory.ContainsKey(SplitLatestInstructionID) && !MainWindowVM.GetInstance.InstructionMemory[SplitLatestInstructionID].IsInstructionActive)
                                 {
                                     CommonFrontEnd.Common.CommonFunctions.InactiveInstructionValidation(SplitLatestInstructionID);
                                     return;

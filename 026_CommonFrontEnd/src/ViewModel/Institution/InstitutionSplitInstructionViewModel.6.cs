@@ -48,13 +48,13 @@ namespace CommonFrontEnd.ViewModel.Institution
             MainInstructionObj.StartTime = MainWindowVM.GetInstance.SplitInstructionMemory[MainInstructionObj.SplitInstructionID].StartTime;
             MainInstructionObj.IsEndTimeEOD = MainWindowVM.GetInstance.SplitInstructionMemory[MainInstructionObj.SplitInstructionID].IsEndTimeEOD;
             MainInstructionObj.IsEndTimeCustom = MainWindowVM.GetInstance.SplitInstructionMemory[MainInstructionObj.SplitInstructionID].IsEndTimeCustom;
-            if (MasterSharedMemory.objMastertxtDictBaseZALVITRO.ContainsKey(Convert.ToInt32(_scripCode)))
+            if (MasterSharedMemory.objMastertxtDictBaseZALVITRO.ContainsKey(Convert.ToInt32(MainInstructionObj.ScripCode)))
             {
-                MainInstructionObj.ISIN = CommonFunctions.GetISIN(Convert.ToInt64(_scripCode), Enumerations.Exchange.ZALVITRO.ToString(), Enumerations.Segment.Equity.ToString());
+                MainInstructionObj.ISIN = CommonFunctions.GetISIN(Convert.ToInt64(MainInstructionObj.ScripCode), Enumerations.Exchange.ZALVITRO.ToString(), Enumerations.Segment.Equity.ToString());
             }
             else
             {
-                MainInstructionObj.ISIN = CommonFunctions.GetISIN(Convert.ToInt64(_scripCode), Enumerations.Exchange.NSE.ToString(), Enumerations.Segment.NEquity.ToString());
+                MainInstructionObj.ISIN = CommonFunctions.GetISIN(Convert.ToInt64(MainInstructionObj.ScripCode), Enumerations.Exchange.NSE.ToString(), Enumerations.Segment.NEquity.ToString());
             }
 
             // EOD takes precedence over a custom end time. When neither flag is set, EndTime is
@@ -183,7 +183,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                 if (MainInstructionObj.AUDFlag == ConstantMessages.AUD_Delete)
                 {
                     MainInstructionObj.FundManagerId = GETInstance.DealerId;
-                    var fmIdentifier = SelectedFundManager.DealerIdentifier;
+                    var fmIdentifier = SelectedFundManager != null ? SelectedFundManager.DealerIdentifier : 0;
                     int fmIdenitfierForMemoryCheck = GETInstance.InstId * 10000 + GETInstance.DealerId;
                     MainInstructionObj.CreatedMemberBy = GETInstance.InstId;
                     MainInstructionObj.CreatedTraderBy = GETInstance.DealerId;
@@ -201,7 +201,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                 }
                 else
                 {
-                    var split = MainWindowVM.GetInstance.SplitInstructionMemory[SelectedSplitInstructionId];
+                    var split = MainWindowVM.GetInstance.SplitInstructionMemory[Split1.SplitInstructionId];
                     // Dealer keys combine institution and dealer as InstId * 10000 + DealerId. For
                     // example, institution 12 and dealer 34 give 120034. This assumes DealerId
                     // stays below 10000, or keys would collide.
@@ -342,9 +342,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                         // split, alongside SplitQuantity.
                         MainInstructionObj.Quantity = Split1.Quantity;
                     }
-                    // The stored instruction is read from InstructionMemory using the selected
-                    // split ID, not the incoming one.
-                    var Instruction = MainWindowVM.GetInstance.InstructionMemory[SelectedSplitInstructionId];
+                    var Instruction = MainWindowVM.GetInstance.InstructionMemory[Split1.SplitInstructionId];
                     // Trader keys use a wider layout than dealer keys: MemberId * 100000 +
                     // TraderId. For example, member 12 and trader 345 give 1200345. Both IDs are
                     // strings converted with Convert.ToInt32, which throws on non-numeric text.

@@ -195,9 +195,9 @@ namespace CommonFrontEnd.ViewModel.Institution
                 if (objSplitData.AUDFlag == ConstantMessages.ADDFLAG)
                 {
                     objSplitData.FundManagerId = VarFinder.GETInstance.DealerId;
-                    // This value is only read and never used later, but it still throws if no fund
+                    // This value is only read and never used later; it is 0 when no fund
                     // manager is selected.
-                    int CreatedByIdentifier = SelectedFundManager.DealerIdentifier;
+                    int CreatedByIdentifier = SelectedFundManager != null ? SelectedFundManager.DealerIdentifier : 0;
                     // Dealer keys are the inst id times 10000 plus the dealer id. For example,
                     // inst 12 and dealer 7 give 120007. This works only while dealer ids stay
                     // below 10000.

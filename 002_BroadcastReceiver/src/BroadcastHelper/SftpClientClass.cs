@@ -279,8 +279,8 @@ namespace BroadcastHelper
                             // A new client replaces the one from the key attempt without
                             // disconnecting it first.
                             clientSftpConn = new SftpClient(sftpHost, sftpPort,
-                                SFTP_PassswordUser,
-                                SFTP_Passsword);
+                                string.IsNullOrEmpty(sftpUserId) ? SFTP_PassswordUser : sftpUserId,
+                                string.IsNullOrEmpty(sftpUserAuth) ? SFTP_Passsword : sftpUserAuth);
 
                             if (clientSftpConn != null)
                             {
@@ -360,8 +360,8 @@ namespace BroadcastHelper
         }
 
         /// <summary>
-        /// Logs in with the SFTP_* user and password fields; sftpUserId and sftpUserAuth are not
-        /// used by ConnectMethod. Hosts come from the ini file or from earlier assignments.
+        /// The password login uses sftpUserId and sftpUserAuth when set, else the SFTP_* user and
+        /// password fields. Hosts come from the ini file or from earlier assignments.
         /// </summary>
         public bool Connect() //송출 SW용
         {

@@ -95,7 +95,9 @@ namespace CommonFrontEnd.View.Auction
                             // before the dropdown opens; without it the open may apply to a combo
                             // box that is not yet ready.
                             cell.Dispatcher.Invoke(DispatcherPriority.Background, new Action(delegate { }));
-                            cb.IsDropDownOpen = true;
+                            cb = cell.Content as ComboBox;
+                            if (cb != null)
+                                cb.IsDropDownOpen = true;
                         }
                     }
                 }

@@ -117,7 +117,9 @@ namespace CommonFrontEnd.View.Order
                         // An empty Background-priority invoke drains pending layout and render
                         // work so the editing content exists before the drop-down opens.
                         cell.Dispatcher.Invoke(DispatcherPriority.Background, new Action(delegate { }));
-                        cb.IsDropDownOpen = true;
+                        cb = cell.Content as ComboBox;
+                        if (cb != null)
+                            cb.IsDropDownOpen = true;
                     }
                 }
             }

@@ -621,7 +621,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                         SetLimit = Convert.ToString(item.Value.ValueLimit);
                         // The utilised amount is divided by 10^7 before display. For example,
                         // 250000000 becomes 25.
-                        long utilisedValue = item.Value.UtilizedLimit / (long)Math.Pow(10, 7);
+                        double utilisedValue = item.Value.UtilizedLimit / Math.Pow(10, 7);
                         UtilisedLimit = utilisedValue > 0 ? CommonFunctions.GetValueInDecimal(utilisedValue, 2) : "0";
                         // The set limit is multiplied by 100 before the utilised value is
                         // subtracted. For example, a limit of 5 and 25 utilised give a balance of

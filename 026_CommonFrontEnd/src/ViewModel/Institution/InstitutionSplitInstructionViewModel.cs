@@ -1096,16 +1096,15 @@ namespace CommonFrontEnd.ViewModel.Institution
                     if (SelectedMemberName != null && !string.IsNullOrWhiteSpace(SelectedMemberName) && Convert.ToString(SelectedMemberName) == items.Value.BrokerName)
                     {
                         SetLimit = Convert.ToString(items.Value.ValueLimit);
-                        // UtilizedLimit is held in raw units; integer division by 10^7 truncates
-                        // toward zero, so a utilised amount below 10^7 shows as "0" and any
-                        // remainder is dropped. Example: 123,456,789 gives 12.
-                        long _UtilisedLimit = items.Value.UtilizedLimit / (long)Math.Pow(10, 7);
+                        // UtilizedLimit is held in raw units; division by 10^7 keeps the fraction.
+                        // Example: 123,456,789 gives 12.3456789, shown as 12.35.
+                        double _UtilisedLimit = items.Value.UtilizedLimit / Math.Pow(10, 7);
                         UtilisedLimit = _UtilisedLimit > 0 ? CommonFunctions.dataArrangeIndianRupee(_UtilisedLimit, 2) : "0";
                         // ValueLimit is scaled by 100 so that it can be compared with the utilised
                         // figure above. Example: a ValueLimit of 5 becomes 500, and with 12
                         // utilised the balance shown is 488.
                         long _SetLimit = items.Value.ValueLimit * 100;
-                        // Balance is the scaled set limit minus the truncated utilised value. It
+                        // Balance is the scaled set limit minus the utilised value. It
                         // can go negative when usage exceeds the limit, and it is formatted the
                         // same way as UtilisedLimit.
                         BalanceLimit = CommonFunctions.dataArrangeIndianRupee((_SetLimit - (_UtilisedLimit)), 2);

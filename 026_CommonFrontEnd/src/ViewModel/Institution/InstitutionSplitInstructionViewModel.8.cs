@@ -107,7 +107,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                             // comes back through this method again.
                             (슩쌋 ?? (슩쌋 = new Processor.INST.INSTAuthenticationProcessor())).ProcessInstitueSplitInstructionRequest(memberData);
                         }
-                        else
+                        else if (SplitAUD != OnlineMarketWatch.SplitActionRecall)
                         {
 
                             // Declining gives back what the request had taken from the parent. For
@@ -139,7 +139,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                         }
                         else
                         {
-                            // Unlike the 999 branch, a recall is excluded here, because a recall
+                            // As in the 999 branch, a recall is excluded here, because a recall
                             // took no quantity from the parent.
                             if (SplitAUD != OnlineMarketWatch.SplitActionRecall)
                             {
@@ -172,7 +172,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                     }
                     // For 99 and 999 this log was already written above. It is not repeated here.
                     if(eInstituteSplitInstructionResponse.ReplyCode != 999 && eInstituteSplitInstructionResponse.ReplyCode != 99)
-                        LoggerUtility.WriteTraceLog(MainWindowVM.GetInstance.SplitInstructionMemory[eInstituteSplitInstructionResponse.SplitInstructionID], eInstituteSplitInstructionResponse.ReplyText, LogConstants.LOG, LogConstants.Request);                
+                        LoggerUtility.WriteTraceLog(MainWindowVM.GetInstance.SplitInstructionMemory.ContainsKey(eInstituteSplitInstructionResponse.SplitInstructionID) ? MainWindowVM.GetInstance.SplitInstructionMemory[eInstituteSplitInstructionResponse.SplitInstructionID] : MemoryManager.DummySplitInstructionModel, eInstituteSplitInstructionResponse.ReplyText, LogConstants.LOG, LogConstants.Request);                
                     // The quick-split status is not moved to failed (3) if the user chose to
                     // resend after 99 or 999. The resend's own reply will set it.
                     if (MemoryManager.DummySplitInstructionModel.IsParentQuickSplit)

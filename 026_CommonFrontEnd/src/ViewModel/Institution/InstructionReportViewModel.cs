@@ -572,7 +572,7 @@ namespace CommonFrontEnd.ViewModel.Institution
 
                 if (!mute) MessageBox.Show(Properties.Resources.ExportSuccessful + pathToWriteFile.ToString(), Properties.Resources.ExportTabText, MessageBoxButton.OK, MessageBoxImage.Asterisk);
             }
-            catch (IOException ex)
+            catch (Exception ex) when (ex is IOException || ex is UnauthorizedAccessException)
             {
                 ExceptionUtility.LogError(ex, -1, Properties.Resources.ZERO);
                 MessageBox.Show(ex.Message, Properties.Resources.ExceptionMsg, MessageBoxButton.OK, MessageBoxImage.Stop);
@@ -828,8 +828,8 @@ namespace CommonFrontEnd.ViewModel.Institution
                     for (int j = 0; j < ColumnProfilingVM.FetchedColumnsFromMemory.Count; j++)
                     {
                         // A substring match is tried first. The exact match on the text inside
-                        // parentheses is only reached when that fails, and it throws for names
-                        // without parentheses, which sends control to the catch.
+                        // parentheses is only reached when that fails, and names without
+                        // parentheses skip it.
                         if (ColumnProfilingVM.FetchedColumnsFromMemory[j].ColumnName.Contains(OrderedColumnModelLis[i].Header))
                         {
                             ColumnProfilingModel OColProfilingModel = new ColumnProfilingModel();
@@ -843,7 +843,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                             ColProfileDetails.Add(OColProfilingModel);
                             break;
                         }
-                        else if (ColumnProfilingVM.FetchedColumnsFromMemory[j].ColumnName.Split('(')[1].Split(')')[0] == OrderedColumnModelLis[i].Header)
+                        else if (ColumnProfilingVM.FetchedColumnsFromMemory[j].ColumnName.IndexOf('(') >= 0 && ColumnProfilingVM.FetchedColumnsFromMemory[j].ColumnName.Split('(')[1].Split(')')[0] == OrderedColumnModelLis[i].Header)
                         {
                             ColumnProfilingModel OColProfilingModel = new ColumnProfilingModel();
                             OColProfilingModel.ColumnName = ColumnProfilingVM.FetchedColumnsFromMemory[j].ColumnName;

@@ -134,8 +134,8 @@ namespace CommonFrontEnd.ViewModel.Institution
         }
 
         /// <summary>
-        /// All four limits must be filled; Convert.ToInt32 throws on text that is not a whole
-        /// number or exceeds the int range.
+        /// All four limits must be filled; text that is not a whole number or exceeds the int
+        /// range is rejected with the same message.
         /// </summary>
         void SaveBtnClick()
         {
@@ -148,11 +148,18 @@ namespace CommonFrontEnd.ViewModel.Institution
                 // On a terminal that is not institutional the save silently does nothing.
                 if (UtilityLoginDetails.GETInstance.IsInstTerminal)
                 {
+                    int dailyInst, dailyNonInst, defaultInst, defaultNonInst;
+                    if (!int.TryParse(DailyInstBroker, out dailyInst) || !int.TryParse(DailyNonInstBroker, out dailyNonInst)
+                        || !int.TryParse(DefaultInstBroker, out defaultInst) || !int.TryParse(DefaultNonInstBroker, out defaultNonInst))
+                    {
+                        ReplyBox = "Please Enter Valid Values";
+                        return;
+                    }
                     LimitManagementModel Obj = new LimitManagementModel();
-                    Obj.DailyInstBroker = Convert.ToInt32(DailyInstBroker);
-                    Obj.DailyNonInstBroker = Convert.ToInt32(DailyNonInstBroker);
-                    Obj.DefaultInstBroker = Convert.ToInt32(DefaultInstBroker);
-                    Obj.DefaultNonInstBroker = Convert.ToInt32(DefaultNonInstBroker);
+                    Obj.DailyInstBroker = dailyInst;
+                    Obj.DailyNonInstBroker = dailyNonInst;
+                    Obj.DefaultInstBroker = defaultInst;
+                    Obj.DefaultNonInstBroker = defaultNonInst;
                     SendRequest(Obj, 0);
                 }
             }

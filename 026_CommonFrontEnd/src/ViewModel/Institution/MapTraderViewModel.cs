@@ -303,7 +303,7 @@ namespace CommonFrontEnd.ViewModel.Institution
 
             // The owner is enabled and focused again before this view goes away, so input returns
             // to it.
-            if (mapTraderView.Owner != null)
+            if (mapTraderView?.Owner != null)
             {
                 mapTraderView.Owner.IsEnabled = true;
                 mapTraderView.Owner.Focus();

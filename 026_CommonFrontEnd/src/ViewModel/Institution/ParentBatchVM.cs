@@ -267,7 +267,8 @@ namespace CommonFrontEnd.ViewModel.Institution
                             break;
                         }
                         else if (InstitutionParentSplitInstructionViewModel.GetInstance.ParentInstructionList[i].InstTrader != ParentBatchCollection[0].DealerID
-                            && InstitutionParentSplitInstructionViewModel.GetInstance.ParentInstructionList[i].UserInstId == ParentBatchCollection[0].UserInstID)
+                            && InstitutionParentSplitInstructionViewModel.GetInstance.ParentInstructionList[i].UserInstId == ParentBatchCollection[0].UserInstID
+                            && !InstitutionParentSplitInstructionViewModel.GetInstance.ParentInstructionList.Any(p => p.InstTrader == ParentBatchCollection[0].DealerID && p.UserInstId == ParentBatchCollection[0].UserInstID))
                         {
                             if (InstitutionParentSplitInstructionViewModel.GetInstance.ParentInstructionList[i].InstructionStatus.Contains("Deleted"))
                             {
@@ -859,6 +860,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                                         // A same-dealer match counts as existing even when it is
                                         // then rejected as deleted.
                                         ExistCheck = true;
+                                        _ParentBatchModel.IsClone = false;
                                         if (InstitutionParentSplitInstructionViewModel.GetInstance.ParentInstructionList[i3].InstructionStatusNew == "Deleted" || 
                                             InstitutionParentSplitInstructionViewModel.GetInstance.ParentInstructionList[i3].InstructionStatusNew == "MD")
                                         {
@@ -1058,6 +1060,9 @@ namespace CommonFrontEnd.ViewModel.Institution
                                             {
                                                 if (MainWindowVM.GetInstance.SplitInstructionMemory != null && MainWindowVM.GetInstance.SplitInstructionMemory.Any())
                                                 {
+                                                    bool hasOpenSplit = MainWindowVM.GetInstance.SplitInstructionMemory.Values.Any(s => s.ParentInstructionID == InstitutionParentSplitInstructionViewModel.GetInstance.ParentInstructionList[i3].ParentInstructionID
+                                                        && (s.InstructionStatus == InstructionStatus.Accepted && (s.AUDFlag == "A" || s.AUDFlag == "U") || s.InstructionStatus == InstructionStatus.Rejected && (s.AUDFlag == "U" || s.AUDFlag == "D"))
+                                                        && Convert.ToInt64(s.SplitQuantity) != (s.SplitTradedQuantity + s.SplitDeletedQuantity));
                                                     foreach (var Object in MainWindowVM.GetInstance.SplitInstructionMemory.Values)
                                                     {
                                                         if (Object.ParentInstructionID == InstitutionParentSplitInstructionViewModel.GetInstance.ParentInstructionList[i3].ParentInstructionID)
@@ -1073,8 +1078,8 @@ namespace CommonFrontEnd.ViewModel.Institution
                                                                 // A split is complete when its quantity equals
                                                                 // traded plus deleted. For example, 100 with 70
                                                                 // traded and 30 deleted is complete, and that makes
-                                                                // the delete fail.
-                                                                if (Convert.ToInt64(Object.SplitQuantity) == (Object.SplitTradedQuantity + Object.SplitDeletedQuantity))//fully splitted - fully executed
+                                                                // the delete fail when no eligible split is still open.
+                                                                if (!hasOpenSplit && Convert.ToInt64(Object.SplitQuantity) == (Object.SplitTradedQuantity + Object.SplitDeletedQuantity))//fully splitted - fully executed
                                                                 {
                                                                     if (!isInstructionNotValid)
                                                                     {
@@ -1359,8 +1364,10 @@ namespace CommonFrontEnd.ViewModel.Institution
             {
                 localDummyParentInstructionModel.ScripCode = CommonFunctions.GetNSEScripCodeFromISIN(ParentBatchCollection[0].INSINCode, Exchange.NSE.ToString()).ToString();
             }
-            // ScripID is always requested for ZALVITRO equity, even when the code came from NSE.
-            localDummyParentInstructionModel.ScripID = CommonFunctions.GetScripId(Convert.ToInt64(localDummyParentInstructionModel.ScripCode), Exchange.ZALVITRO, Segment.Equity);
+            // ScripID is requested on the exchange whose master holds the scrip code.
+            localDummyParentInstructionModel.ScripID = MasterSharedMemory.objMastertxtDictBaseZALVITRO.ContainsKey(Convert.ToInt32(localDummyParentInstructionModel.ScripCode))
+                ? CommonFunctions.GetScripId(Convert.ToInt64(localDummyParentInstructionModel.ScripCode), Exchange.ZALVITRO, Segment.Equity)
+                : CommonFunctions.GetScripId(Convert.ToInt64(localDummyParentInstructionModel.ScripCode), Exchange.NSE, Segment.NEquity);
             
             if (MasterSharedMemory.objMastertxtDictBaseZALVITRO.ContainsKey(Convert.ToInt32(localDummyParentInstructionModel.ScripCode)))
             {
@@ -1522,10 +1529,16 @@ namespace CommonFrontEnd.ViewModel.Institution
             localDummyParentInstructionModel = new ParentInstructionModel();
 
             IsFromBatch = true;
-            // Unlike the add path, the update path does not retry the scrip lookup on NSE when the
+            // Like the add path, the update path retries the scrip lookup on NSE when the
             // ZALVITRO lookup fails.
             localDummyParentInstructionModel.ScripCode = CommonFunctions.GetNSEScripCodeFromISIN(ParentBatchCollection[0].INSINCode, Exchange.ZALVITRO.ToString()).ToString();
-            localDummyParentInstructionModel.ScripID = CommonFunctions.GetScripId(Convert.ToInt64(localDummyParentInstructionModel.ScripCode), Exchange.ZALVITRO, Segment.Equity);
+            if (localDummyParentInstructionModel.ScripCode == "-1")
+            {
+                localDummyParentInstructionModel.ScripCode = CommonFunctions.GetNSEScripCodeFromISIN(ParentBatchCollection[0].INSINCode, Exchange.NSE.ToString()).ToString();
+            }
+            localDummyParentInstructionModel.ScripID = MasterSharedMemory.objMastertxtDictBaseZALVITRO.ContainsKey(Convert.ToInt32(localDummyParentInstructionModel.ScripCode))
+                ? CommonFunctions.GetScripId(Convert.ToInt64(localDummyParentInstructionModel.ScripCode), Exchange.ZALVITRO, Segment.Equity)
+                : CommonFunctions.GetScripId(Convert.ToInt64(localDummyParentInstructionModel.ScripCode), Exchange.NSE, Segment.NEquity);
             if (MasterSharedMemory.objMastertxtDictBaseZALVITRO.ContainsKey(Convert.ToInt32(localDummyParentInstructionModel.ScripCode)))
             {
                 localDummyParentInstructionModel.ISIN = CommonFunctions.GetISIN(Convert.ToInt64(localDummyParentInstructionModel.ScripCode), Exchange.ZALVITRO.ToString(), Segment.Equity.ToString());

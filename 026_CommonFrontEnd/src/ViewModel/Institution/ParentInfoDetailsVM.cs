@@ -123,8 +123,8 @@ namespace CommonFrontEnd.ViewModel.Institution
                 writer.Write(b.wn.쌏쌊());
                 writer.Write(writer.NewLine);
                 string separator = b.wn.신쌍();
-                // Fields are joined as they are, without quoting, so each line has exactly as many
-                // values as the array.
+                // Fields holding the separator, a quote or a line break are quoted, so each line has
+                // exactly as many values as the array.
                 foreach (ParentInstructionModel item in _parentInfoList)
                 {
                     writer.Write(string.Join(separator, new object[]
@@ -155,13 +155,13 @@ namespace CommonFrontEnd.ViewModel.Institution
                         item.SplitID,
                         item.MemberName,
                         item.Tradername
-                    }));
+                    }.Select(field => QuoteField(field, separator))));
                     writer.Write(writer.NewLine);
                 }
                 // The confirmation is shown only after every row has been written.
                 MessageBox.Show(b.wn.쌏쌌() + dialog.FileName.ToString(), b.wn.슻쌢(), MessageBoxButton.OK, MessageBoxImage.Asterisk);
             }
-            catch (IOException ex)
+            catch (Exception ex)
             {
                 ExceptionUtility.LogError(ex, -1, b.wn.슱());
                 MessageBox.Show(b.wn.시쌟(), b.wn.시싌(), MessageBoxButton.OK, MessageBoxImage.Hand);
@@ -175,6 +175,14 @@ namespace CommonFrontEnd.ViewModel.Institution
                     writer.Close();
                 }
             }
+        }
+
+        private static string QuoteField(object value, string separator)
+        {
+            string text = value?.ToString() ?? string.Empty;
+            if (text.Contains(separator) || text.IndexOfAny(new[] { '"', '\r', '\n' }) >= 0)
+                return "\"" + text.Replace("\"", "\"\"") + "\"";
+            return text;
         }
 
         private void CloseWindow(object parameter) => CloseWindow();

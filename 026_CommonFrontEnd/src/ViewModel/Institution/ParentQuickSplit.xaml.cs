@@ -384,7 +384,8 @@ namespace CommonFrontEnd.ViewModel.Institution
                         {
                             if (string.IsNullOrEmpty(ParentQuickSplitCollection[loopCount].ConditionPrice))
                             {
-                                ParentQuickSplitCollection[loopCount].InstructionStatus = "Please enter condition price";
+                                ErrorMessage = "Please enter condition price";
+                                ParentQuickSplitCollection[loopCount].InstructionStatus = ErrorMessage;
                             }
                             else
                             {
@@ -504,6 +505,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                         {
                             ParentQuickSplitCollection.RemoveAt(indexInCollection);
                         }
+                        SelectedQuickSplitInstructionList.RemoveAt(0);
                     }
 
                     // The total is recomputed so it matches the rows that remain.

@@ -346,7 +346,7 @@ namespace CommonFrontEnd.ViewModel.Institution
 
 
             model.InstructionStatusDescription = model.InstructionStatus.GetEnumDescription();
-            model.IsAdminInstruction = SelectedMemberTrader.DealerTraderId == 0 || SelectedMemberTrader.DealerTraderId == 200;
+            model.IsAdminInstruction = SelectedMemberTrader != null && (SelectedMemberTrader.DealerTraderId == 0 || SelectedMemberTrader.DealerTraderId == 200);
             // The Yes/No flag mirrors the boolean copy option, for consumers that expect the Keys
             // values.
             model.CopyParentInst = (model.IsGetParentInstruction == true) ? Keys.Yes : Keys.No;
@@ -386,7 +386,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                     /// <summary>
                     /// To Get Fund Manager
                     /// </summary>
-                    int key = SelectedFundManager.DealerIdentifier;
+                    int key = SelectedFundManager == null ? 0 : SelectedFundManager.DealerIdentifier;
 
                     int keyLogin = (LogInController.GETInstance.InstId * 10000) + LogInController.GETInstance.DealerId;
                     model.CreatedMemberBy = LogInController.GETInstance.InstId;

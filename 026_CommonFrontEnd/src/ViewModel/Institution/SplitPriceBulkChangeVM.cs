@@ -462,15 +462,16 @@ namespace CommonFrontEnd.ViewModel.Institution
         private void modify()
         {
             // Sets each row's Reply to the block message for its status and flag, or to empty if
-            // nothing blocks it. If an FE row is found without admin permission, the method
-            // returns before later rows are examined, and that row's Reply is not updated.
+            // nothing blocks it. An FE row without admin permission gets the admin message as its
+            // Reply, and the scan goes on to later rows.
             foreach (SplitBulkChangeModel edit in SplitBulkChangeCollection)
             {
                 ReplyMessage = string.Empty;
                 if (edit.InstructionStatus == InstructionStatus.FE && !InstitutionParentSplitInstructionViewModel.ButtonModifyValue)
                 {
                     ReplyMessage = "Modification of a fully executed instruction is not allowed by your Admin.";
-                    return;
+                    edit.Reply = ReplyMessage;
+                    continue;
                 }
                 switch (edit.InstructionStatus)
                 {

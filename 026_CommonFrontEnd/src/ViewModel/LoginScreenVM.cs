@@ -1359,8 +1359,7 @@ namespace CommonFrontEnd.ViewModel
                     oPasswordBox = obj as PasswordBox;
                     if (Convert.ToString(txtBowVisiblePasswordboxVisibility) == CommonMessage.VisibilityVisible)
                     {
-                        oPasswordBox.Password = txtBowVisiblePasswordbox;
-                        Globals.GETInstance.BowDecryptedPassword = oPasswordBox.Password.Trim();
+                        Globals.GETInstance.BowDecryptedPassword = txtBowVisiblePasswordbox.Trim();
                         Bowpwd = Globals.GETInstance.BowDecryptedPassword;
                     }
                     else
@@ -1480,8 +1479,7 @@ namespace CommonFrontEnd.ViewModel
                         oPasswordBox = obj as PasswordBox;
                         if (Convert.ToString(txtBowVisiblePasswordboxVisibility) == CommonMessage.VisibilityVisible)
                         {
-                            oPasswordBox.Password = txtBowVisiblePasswordbox;
-                            Globals.GETInstance.BowDecryptedPassword = oPasswordBox.Password.Trim();
+                            Globals.GETInstance.BowDecryptedPassword = txtBowVisiblePasswordbox.Trim();
                             Bowpwd = Globals.GETInstance.BowDecryptedPassword;
                         }
                         else
@@ -1560,8 +1558,7 @@ namespace CommonFrontEnd.ViewModel
                         oPasswordBox = obj as PasswordBox;
                         if (Convert.ToString(txtBowVisiblePasswordboxVisibility) == CommonMessage.VisibilityVisible)
                         {
-                            oPasswordBox.Password = txtBowVisiblePasswordbox;
-                            Globals.GETInstance.BowDecryptedPassword = oPasswordBox.Password.Trim();
+                            Globals.GETInstance.BowDecryptedPassword = txtBowVisiblePasswordbox.Trim();
                             Bowpwd = Globals.GETInstance.BowDecryptedPassword;
                         }
                         else
@@ -1780,9 +1777,9 @@ namespace CommonFrontEnd.ViewModel
                 if (oLogonRequest != null)
                 {
                     oLogonRequest.BowUserID = BOWUserID;
-                    // The BOW password is always taken from the visible textbox field, whichever
-                    // password box was shown.
-                    oLogonRequest.BowPassword = txtBowVisiblePasswordbox;
+                    // The BOW password is the value read at login from whichever password box
+                    // was shown.
+                    oLogonRequest.BowPassword = Bowpwd;
                     oLogonRequest.BOWTodaysDateTime = Globals.GETInstance.TodaysDateTime;
                 }
             }

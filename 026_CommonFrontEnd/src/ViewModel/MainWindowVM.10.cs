@@ -773,7 +773,7 @@ namespace CommonFrontEnd.ViewModel
             }
             else if (MW != null && MW.IsVisible)
             {
-                if (MW.cb_watchlist.SelectedItem != null)
+                if (MW.cb_watchlist.SelectedItem != null && CommonFrontEnd.ViewModel.Touchline.MarketWatchVM.SelectedItem != null)
                 {
                     // The scrip code comes from the market watch view model's static selected
                     // item, not from the watchlist combo box that was checked.
@@ -785,7 +785,7 @@ namespace CommonFrontEnd.ViewModel
             // its owner is set and again afterwards.
             if (GETInstance.IsLoggedIN)
             {
-                CommonFrontEnd.View.MarketReports MR_Win = new CommonFrontEnd.View.MarketReports();
+                CommonFrontEnd.View.MarketReports MR_Win = Application.Current.Windows.OfType<CommonFrontEnd.View.MarketReports>().FirstOrDefault() ?? new CommonFrontEnd.View.MarketReports();
                 // A window created just above has not loaded yet, so IsLoaded is false here.
                 // Whether it is replaced with a second new instance depends on the flag it is
                 // compared with.
@@ -793,6 +793,7 @@ namespace CommonFrontEnd.ViewModel
                     MR_Win = new CommonFrontEnd.View.MarketReports();
                 MR_Win.Activate();
                 MR_Win.Owner = Application.Current.MainWindow;
+                MR_Win.Show();
                 MR_Win.Activate();
             }
         }

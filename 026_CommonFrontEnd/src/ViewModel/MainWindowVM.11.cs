@@ -190,14 +190,14 @@ namespace CommonFrontEnd.ViewModel
                                                 // with the N format.
                                                 int decimalPrecision = 2;
 
-                                                // A zero last-trade rate is shown as blank.
+                                                // A zero last-trade rate is shown as "-".
                                                 if (ssobjbctown.lastTradeRateL != 0)
                                                     AuctionTouchLineVM.AucTouchLineData[index].EquityLtp = $"{ssobjbctown.lastTradeRateL / Math.Pow(10, decimalPrecision):N}";
                                                 else
                                                     AuctionTouchLineVM.AucTouchLineData[index].EquityLtp = $"{string.Empty}";
 
 
-                                                if (!string.IsNullOrEmpty($"{ssobjbctown.lastTradeRateL / Math.Pow(10, decimalPrecision)}"))
+                                                if (!string.IsNullOrEmpty(AuctionTouchLineVM.AucTouchLineData[index].EquityLtp))
                                                 {
                                                     AuctionTouchLineVM.AucTouchLineData[index].EquityLtp = $"{ssobjbctown.lastTradeRateL / Math.Pow(10, decimalPrecision):N}";
 

@@ -27,9 +27,9 @@ namespace CommonFrontEnd.Model.Auction
         {
             get { return _latestrate; }
             set { _latestrate = value;
-                // Placeholder text (hyphen or "not available") skips the conversion, so the sort
-                // key keeps its last value instead of being reset.
-                if (EquityLtp != clsConstants.EM_HYPHEN && EquityLtp != clsConstants.EM_NOT_AVAILABLE)
+                // Blank or placeholder text (hyphen or "not available") skips the conversion, so the
+                // sort key keeps its last value instead of being reset.
+                if (!string.IsNullOrEmpty(EquityLtp) && EquityLtp != clsConstants.EM_HYPHEN && EquityLtp != clsConstants.EM_NOT_AVAILABLE)
                 {
                     // Scales by 100 and truncates toward zero, so "123.45" gives 12345. Any other
                     // non-numeric text throws here, after the backing field is already set and

@@ -184,12 +184,12 @@ namespace CommonFrontEnd.ViewModel
                                         // MessageIndex still moves by the full Length.
                                         int cnt = Filed.Length > bytez.Length ? bytez.Length : Filed.Length;
 
-                                        char[] c = Encoding.UTF8.GetString(arr).ToCharArray();
+                                        char[] c = Encoding.ASCII.GetChars(arr, MessageIndex, cnt);
 
 
 
                                         output.Append(Filed.Name + All.EqualTo);
-                                        output.Append(Encoding.ASCII.GetBytes(c, 0, cnt, bytez, 0));
+                                        output.Append(c);
                                         output.Append(seperator);
                                         MessageIndex = MessageIndex + Filed.Length;
                                         break;
@@ -199,12 +199,12 @@ namespace CommonFrontEnd.ViewModel
 
                                         int cnt1 = Filed.Length > bytez1.Length ? bytez1.Length : Filed.Length;
 
-                                        char[] c1 = Encoding.UTF8.GetString(arr).ToCharArray();
+                                        char[] c1 = Encoding.ASCII.GetChars(arr, MessageIndex, cnt1);
 
 
 
                                         output.Append(Filed.Name + All.EqualTo);
-                                        output.Append(Encoding.ASCII.GetBytes(c1, 0, cnt1, bytez1, 0));
+                                        output.Append(c1);
                                         output.Append(seperator);
                                         MessageIndex = MessageIndex + Filed.Length;
                                         break;
@@ -418,10 +418,10 @@ namespace CommonFrontEnd.ViewModel
 
                                                 int repCnt = RepFiled.Length > repBytez.Length ? repBytez.Length : RepFiled.Length;
 
-                                                char[] repC = Encoding.UTF8.GetString(arr).ToCharArray();
+                                                char[] repC = Encoding.ASCII.GetChars(arr, MessageIndex, repCnt);
 
                                                 output.Append(RepFiled.Name + All.EqualTo);
-                                                output.Append(Encoding.ASCII.GetBytes(repC, 0, repCnt, repBytez, 0));
+                                                output.Append(repC);
                                                 output.Append(seperator);
                                                 MessageIndex = MessageIndex + RepFiled.Length;
                                                 break;
@@ -430,10 +430,10 @@ namespace CommonFrontEnd.ViewModel
 
                                                 int repCnt1 = RepFiled.Length > repBytez1.Length ? repBytez1.Length : RepFiled.Length;
 
-                                                char[] repC1 = Encoding.UTF8.GetString(arr).ToCharArray();
+                                                char[] repC1 = Encoding.ASCII.GetChars(arr, MessageIndex, repCnt1);
 
                                                 output.Append(RepFiled.Name + All.EqualTo);
-                                                output.Append(Encoding.ASCII.GetBytes(repC1, 0, repCnt1, repBytez1, 0));
+                                                output.Append(repC1);
                                                 output.Append(seperator);
                                                 MessageIndex = MessageIndex + RepFiled.Length;
                                                 break;
@@ -567,8 +567,8 @@ namespace CommonFrontEnd.ViewModel
             else
                 strFile = string.Format(All.InstReqrepLogFilePath, path);
             path = System.IO.Path.Combine(di.ToString(), strFile);
-            // The computed path is recorded in globalpath on every call, even when the existing
-            // writer points elsewhere.
+            // The computed path is recorded in globalpath on every call.
+            string previousPath = globalpath;
             globalpath = path;
 
 
@@ -578,12 +578,13 @@ namespace CommonFrontEnd.ViewModel
                 // the file would throw.
                 Directory.CreateDirectory(di.ToString());
             }
-            // The writer is opened once and then reused. Later calls keep appending to the first
-            // file opened, even if the date or separator changes, and opening with append false
-            // truncates any file already at that path.
-            if (sw == null)
+            // The writer is reused while the computed path stays the same. When the path changes
+            // it is reopened, and opening in append mode keeps any file already at that path.
+            if (sw == null || !string.Equals(previousPath, path, StringComparison.OrdinalIgnoreCase))
             {
-                sw = new StreamWriter(path, false);
+                if (sw != null)
+                    sw.Dispose();
+                sw = new StreamWriter(path, true);
              }
 
             sw.WriteLine(sb.ToString());

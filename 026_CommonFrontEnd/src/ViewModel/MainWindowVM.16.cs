@@ -184,6 +184,8 @@ namespace CommonFrontEnd.ViewModel
             // g_PrevEqtyLoginDate_ca may still be empty here if earlier prompts did not return.
             // The results -1, 3 and 6 from CompareDateSettmaster are treated as a mismatch of the
             // cut-off or logout dates against the previous login date.
+            if (SharedMemories.MasterSharedMemory.objMasterDatesDict == null)
+                return;
             int LoginCheck = CommonFunctions.CompareDateSettmaster(SharedMemories.MasterSharedMemory.objMasterDatesDict["LOGINCUTOFFEQT"].MasterDate, g_PrevEqtyLoginDate_ca);
             int logoutcheck = CommonFunctions.CompareDateSettmaster(SharedMemories.MasterSharedMemory.objMasterDatesDict["EQTLOGOUTTIME"].MasterDate, g_PrevEqtyLoginDate_ca);
             // When both checks fail, the combined message is shown rather than the two separate
@@ -229,11 +231,11 @@ namespace CommonFrontEnd.ViewModel
             // The version number is stored as an integer number of hundredths. For example, "1234"
             // becomes "V12.34". The N2 format uses the current culture, so a comma decimal
             // separator or thousands grouping would change the result.
-            Version = string.Format("V{0:N2}", (Convert.ToDecimal(Version) / 100));
+            Version = string.Format("V{0:N2}", (Convert.ToDecimal(Version?.TrimStart('V')) / 100));
             string MWVesrion = AppName + " - Ver(";
             // This writes the formatted version back without its dot. For example, "V12.34"
-            // becomes "V1234". Calling this method a second time would then divide an
-            // already-divided value.
+            // becomes "V1234". On a later call the leading "V" is removed before the
+            // conversion above.
             UtilityLoginDetails.GETInstance.VersionNo = (Version.Split('.'))[0] + (Version.Split('.'))[1];
             // A missing connection-mode setting falls back to "TREND".
             UtilityLoginDetails.settingConnectionMode = parser.GetSetting("FrontEndConnection", "SETTING_MODE");

@@ -224,6 +224,7 @@ namespace CommonFrontEnd.ViewModel
         /// marshalled field by field onto the native version-info layout. Reordering, adding or
         /// resizing a field shifts every later field and corrupts the values read back.
         /// </summary>
+        [StructLayout(LayoutKind.Sequential, CharSet = CharSet.Unicode)]
         internal struct OsVersionInfoEx
         {
             /// <summary>

@@ -124,15 +124,13 @@ namespace CommonFrontEnd.ViewModel
                 }
                 else
                 {
-                    // A newly created alert catcher is positioned and owned by the main window but
-                    // then hidden, so the first click on this menu does not show it. Only a later
-                    // click through the existing-window branch shows it. The alert catcher
-                    // settings window behaves the same way.
+                    // A newly created alert catcher is positioned, owned by the main window and
+                    // shown. The alert catcher settings window behaves the same way.
                     AlertCatcher = new AlertCatcher();
                     CommonFunctions.GetWindowsLocation(AlertCatcher);
                     AlertCatcher.Activate();
                     AlertCatcher.Owner = Application.Current.MainWindow;
-                    AlertCatcher.Hide();
+                    AlertCatcher.Show();
                 }
                 CommonFunctions.AddInWindowsDict(AlertCatcher);
             }
@@ -159,7 +157,7 @@ namespace CommonFrontEnd.ViewModel
                     CommonFunctions.GetWindowsLocation(AlertCatcherSetting);
                     AlertCatcherSetting.Activate();
                     AlertCatcherSetting.Owner = Application.Current.MainWindow;
-                    AlertCatcherSetting.Hide();
+                    AlertCatcherSetting.Show();
                 }
                 CommonFunctions.AddInWindowsDict(AlertCatcherSetting);
             }

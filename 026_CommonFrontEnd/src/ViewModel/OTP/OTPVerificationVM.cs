@@ -140,10 +140,12 @@ namespace CommonFrontEnd.ViewModel.OTP
             if (string.IsNullOrEmpty(EnterOTP))
             {
                 MessageBox.Show(Localize.EnterOTPHere, Localize.ConformationMessage, MessageBoxButton.OK, MessageBoxImage.Hand);
+                isVerifyEnable = true;
             }
             else if (EnterOTP.Length < 6)
             {
                 MessageBox.Show(Localize.EnterValidOTP, Localize.ConformationMessage, MessageBoxButton.OK, MessageBoxImage.Hand);
+                isVerifyEnable = true;
             }
             else
             {

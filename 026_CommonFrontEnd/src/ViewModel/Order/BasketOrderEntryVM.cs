@@ -1675,6 +1675,7 @@ namespace CommonFrontEnd.ViewModel.Order
                 else
                 {
                     ViewReply = ResourceHelper.ObjHelper.strOECreationFailed1;
+                    EnableaddBtn(true);
                     return;
                 }
             }

@@ -996,6 +996,8 @@ namespace CommonFrontEnd.ViewModel.Order
                                             }
                                             else
                                             {
+                                                writer1.Close();
+                                                File.Delete(csvfilepath);
                                                 ReplyTxt = Strings.duplicateKeyBasket;
                                                 return;
                                             }
@@ -1004,6 +1006,8 @@ namespace CommonFrontEnd.ViewModel.Order
                                     catch (Exception ex)
                                     {
                                         ExceptionUtility.LogError(ex);
+                                        ReplyTxt = ex.Message;
+                                        return;
                                     }
                                 }
                                 else
@@ -1094,6 +1098,8 @@ namespace CommonFrontEnd.ViewModel.Order
                                         catch (Exception ex)
                                         {
                                             ExceptionUtility.LogError(ex);
+                                            ReplyTxt = ex.Message;
+                                            return;
                                         }
                                     }
                                     else
@@ -1151,11 +1157,13 @@ namespace CommonFrontEnd.ViewModel.Order
                                         catch (Exception ex)
                                         {
                                             ExceptionUtility.LogError(ex);
+                                            ReplyTxt = ex.Message;
+                                            return;
                                         }
                                     }
                                 }
-                                // This success message also follows the paths that only logged an
-                                // exception.
+                                // This success message follows only the paths that completed
+                                // without an exception.
                                 System.Windows.MessageBox.Show(Strings.successMessage + csvfilepath, Strings.information, MessageBoxButton.OK, MessageBoxImage.Asterisk);
                                 BasketNameTxt = string.Empty;
                             }
@@ -1311,7 +1319,8 @@ namespace CommonFrontEnd.ViewModel.Order
                     string uniqueKey = string.Format(Strings.uniqueKeyFormat, BasketIdSelectedItem, obj.ScripCodeID);
                     objTemp.UniqueKey = uniqueKey;
                     requestedScripCodes.Add(Convert.ToInt32(objTemp.ScripCode));
-                    selectedListTemp.Add(objTemp);
+                    if (Convert.ToDecimal(objTemp.LTP) > 0)
+                        selectedListTemp.Add(objTemp);
                 }
                 MainWindowVM.isRequestFromBasket = false;
                 MainWindowVM.isRequestFromBatch = false;

@@ -1110,9 +1110,9 @@ namespace CommonFrontEnd.ViewModel.Order
             }
             else
                 tempForFullyExecute.Time = Convert.ToDateTime(orderModel.Time);
-            // Timeonly is always parsed from orderModel.Time, even for stop-loss triggers whose
-            // Time field was bypassed above; an unparsable Time throws here.
-            DateTime ressss = DateTime.Parse(orderModel.Time);
+            // Timeonly comes from the dummy-dated time for stop-loss triggers and is parsed from
+            // orderModel.Time otherwise.
+            DateTime ressss = orderModel.IsStopLossTrigger ? Convert.ToDateTime(tempForFullyExecute.Time) : DateTime.Parse(orderModel.Time);
             tempForFullyExecute.Timeonly = ressss.ToString(StringLiterals.TimeFormatLive);
 
             // A zero traded quantity would divide by zero, so AvgRate is left unset for such rows

@@ -1042,7 +1042,7 @@ namespace CommonFrontEnd.ViewModel.Order
             TextBox textbox = (System.Windows.Controls.TextBox)sender;
             String textboxname;
             int key = 0;
-            if (((System.Windows.FrameworkElement)((System.Windows.Controls.TextBox)sender).TemplatedParent).Name == Text.ScripSymSelected)
+            if (((System.Windows.FrameworkElement)((System.Windows.Controls.TextBox)sender).TemplatedParent).Name == nameof(GrabOddLotOrderEntry.ScripSymSelect))
             {
                 textboxname = textbox.Text;
                 if(textboxname != ScripSymSelected)
@@ -1067,7 +1067,7 @@ namespace CommonFrontEnd.ViewModel.Order
                     textbox.Text = textboxname;
                 }
             }
-            else if (((System.Windows.FrameworkElement)((System.Windows.Controls.TextBox)sender).TemplatedParent).Name == Text.ScripCodeSelected)
+            else if (((System.Windows.FrameworkElement)((System.Windows.Controls.TextBox)sender).TemplatedParent).Name == nameof(GrabOddLotOrderEntry.ScripCodeSelected))
             {
                 int tryParseintOut;
                 // A parse result of 0 covers both text that is not a number and a literal 0.

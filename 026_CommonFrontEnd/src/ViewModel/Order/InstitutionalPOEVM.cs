@@ -79,8 +79,8 @@ namespace CommonFrontEnd.ViewModel.Order
             NormalOrderEntry objOrd = Application.Current.Windows.OfType<NormalOrderEntry>().FirstOrDefault();
             if (objOrd != null)
             {
-                // Trim is applied here but not in the new-window branch, so padded indicators only
-                // switch mode on a reused window.
+                // Trim is applied here as in the new-window branch, so padded indicators switch
+                // mode in both cases.
                 if (SelectedRow.BuySellIndicator.Trim() == Enumerations.TransactionType.B.ToString())
                 {
                     if (objOrd.WindowState == WindowState.Minimized) objOrd.WindowState = WindowState.Normal;
@@ -106,11 +106,11 @@ namespace CommonFrontEnd.ViewModel.Order
                 objOrd.Owner = Application.Current.MainWindow;
                 // If the indicator is neither B nor S, the window keeps whatever mode it was
                 // created with.
-                if (SelectedRow.BuySellIndicator == Enumerations.TransactionType.B.ToString())
+                if (SelectedRow.BuySellIndicator.Trim() == Enumerations.TransactionType.B.ToString())
                 {
                     if ((objOrd.DataContext as OrderControlVM).WindowColour != "BUYORDBACKCOLOR") (objOrd.DataContext as OrderControlVM).TheBFMode("01");
                 }
-                if (SelectedRow.BuySellIndicator == Enumerations.TransactionType.S.ToString())
+                if (SelectedRow.BuySellIndicator.Trim() == Enumerations.TransactionType.S.ToString())
                 {
                     if ((objOrd.DataContext as OrderControlVM).WindowColour != "SELORDBACKCOLOR")  (objOrd.DataContext as OrderControlVM).TheBFMode("02");
                 }

@@ -402,9 +402,9 @@ namespace CommonFrontEnd.ViewModel.Order
         {
             // The NSE-level default is consulted first, but only for Equity with the BOW option or
             // for NEquity. NSE maps only CLIENT and OWN, and anything else becomes CLIENT.
-            if ((chkBOWOrder == true && ScripSelectedSegment == ScripSegment.Equity.ToString()) || ScripSelectedSegment == ScripSegment.NEquity.ToString())
+            bool useNseDefault = (chkBOWOrder == true && ScripSelectedSegment == ScripSegment.Equity.ToString()) || ScripSelectedSegment == ScripSegment.NEquity.ToString();
             {
-                if (ShortClientIDNseCheck == Boolean.TrueString)
+                if (useNseDefault && ShortClientIDNseCheck == Boolean.TrueString)
                 {
                     if (UtilityOrderDetails.GETInstance.NseClientType == ClientTypes.CLIENT.ToString())
                     {

@@ -795,8 +795,8 @@ namespace CommonFrontEnd.ViewModel.Order
                 if (setting != null && setting == MessagesConstants.BranchSelected)
                 {
                     // FirstOrDefault returns null when the client is not in ObjClientCollection,
-                    // and .ClientType would then throw.
-                    Clienttype = ClientProfilingVM.GetInstance.ObjClientCollection.Where(p1 => p1.ClientCode == shortClientText).FirstOrDefault().ClientType;
+                    // and the type then stays empty.
+                    Clienttype = ClientProfilingVM.GetInstance.ObjClientCollection.Where(p1 => p1.ClientCode == shortClientText).FirstOrDefault()?.ClientType ?? string.Empty;
                 }
                 else
                 {

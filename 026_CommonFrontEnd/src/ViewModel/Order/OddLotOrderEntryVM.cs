@@ -1376,10 +1376,9 @@ namespace CommonFrontEnd.ViewModel.Order
                                 if (count > 0)
                                 {
                                     this.CpCodeText = ClientProfilingVM.GetInstance.ObjClientCollection.Where(x => (x.ShortClientId == this.ShortClientSelectedText || x.CompleteClientId == this.ShortClientSelectedText)).FirstOrDefault().CPCodeEquity;
-                                    // This lookup matches on the short id only, unlike the count
-                                    // above, so a client found only by complete id gives null and
-                                    // the access throws; the catch logs it.
-                                    string clientType = ClientProfilingVM.GetInstance.ObjClientCollection.Where(x => x.ShortClientId == this.ShortClientSelectedText).FirstOrDefault().ClientType;
+                                    // This lookup matches on the short or complete id, like the
+                                    // count above.
+                                    string clientType = ClientProfilingVM.GetInstance.ObjClientCollection.Where(x => (x.ShortClientId == this.ShortClientSelectedText || x.CompleteClientId == this.ShortClientSelectedText)).FirstOrDefault().ClientType;
                                     // FII and FRG clients with no CP code on file get the FII
                                     // value as their participant code.
                                     if ((string.IsNullOrEmpty(this.CpCodeText) || this.CpCodeText == string.Empty) && (clientType == ClientTypes.FII.ToString() || clientType == ClientTypes.FRG.ToString()))
@@ -1922,9 +1921,8 @@ namespace CommonFrontEnd.ViewModel.Order
                 CommonFrontEnd.Common.CommonFunctions.ModelCreation(Convert.ToString(this.SelectedScripCode), this.SelectedScripId, segmentID, buySell, volume, quan, price, allOrNone, client_type, ClientID, OrderType, GTString, partPro, bypassFlag, tempBypass, oddLotFlag, mode, ref objOrderModel);
                 this.messageData = string.Empty;
                 this.ErrorMsg = string.Empty;
-                // quantity is still 0 here, so this check gets "0" rather than the entered
-                // quantity.
-                Validations.ValidateClientTypeBussinessValidation(Convert.ToString(quantity), ClientID, client_type, ref this.messageData, ref this.messageCategory);
+                // The check is given the scrip code, as in the grab path.
+                Validations.ValidateClientTypeBussinessValidation(Convert.ToString(this.SelectedScripCode), ClientID, client_type, ref this.messageData, ref this.messageCategory);
                 if (this.messageData != string.Empty)
                 {
                     if (this.messageCategory == CommonFrontEnd.Common.Enumerations.Order.MessageCategories.Confirmation)

@@ -86,7 +86,7 @@ namespace CommonFrontEnd.ViewModel.Order
         private TimeBasedStatus _selectedTimeBasedStatus = TimeBasedStatus.ALL;
 
         /// <summary>
-        /// Resolved once while the view model is set up and used for grid selection commands.
+        /// Resolved while the view model is set up, or when first needed, and used for grid selection commands.
         /// </summary>
         private static OrderSliceTimeBasedExecution _timeBasedExecutionWindow = null;
         public static List<OrderModel> OrdersList = new List<OrderModel>();
@@ -858,6 +858,8 @@ namespace CommonFrontEnd.ViewModel.Order
             {
                 // The caption shows which action comes next. The grid's SelectAll updates
                 // SelectedOrderSliceList through its binding.
+                _timeBasedExecutionWindow = _timeBasedExecutionWindow ??
+                  Application.Current.Windows.OfType<OrderSliceTimeBasedExecution>().FirstOrDefault();
                 if (SelectDeselectAllContent == "_Select All")
                 {
                     _timeBasedExecutionWindow.dgTimeBasedOrderExecution.SelectAll();

@@ -3065,6 +3065,10 @@ namespace CommonFrontEnd.ViewModel.Order
                     if (sliceLimitExceeded)
                     {
                         IsBusyLoading = true;
+                        if (MainWindowVM.timeBasedSliceTimer != null)
+                        {
+                            MainWindowVM.timeBasedSliceTimer.Enabled = true;
+                        }
                         return;
                     }
 
@@ -3121,6 +3125,7 @@ namespace CommonFrontEnd.ViewModel.Order
                     }
 
                     CommonFunctions.WriteTimeBasedOrderSliceDetailsIntoFile(OrderSlicedList);
+                    IsBusyLoading = true;
                     ShowTimeBasedExecutionWindow();
 
                     if (timeBasedSliceId > 0)
@@ -3948,7 +3953,7 @@ namespace CommonFrontEnd.ViewModel.Order
                                     }
                                 }
 
-                                if (IsInstituteInstruction && (int)instructionTemp.PriceCondition == 0 && instructionTemp.BuyOrSell == "BUY" && instructionTemp.InstructionType == Common.Enumerations.OrderPriceType.Limit)
+                                if (IsInstituteInstruction && (int)instructionTemp.PriceCondition == 0 && instructionTemp.BuyOrSell == Common.Enumerations.Order.BuySellFlag.B.ToString() && instructionTemp.InstructionType == Common.Enumerations.OrderPriceType.Limit)
                                 {
                                     var ltp = Convert.ToDecimal(LastTradedPrice);
 
@@ -3964,7 +3969,7 @@ namespace CommonFrontEnd.ViewModel.Order
                                     }
                                 }
 
-                                if (IsInstituteInstruction && (int)instructionTemp.PriceCondition == 0 && instructionTemp.BuyOrSell == "SELL" && instructionTemp.InstructionType == Common.Enumerations.OrderPriceType.Limit)
+                                if (IsInstituteInstruction && (int)instructionTemp.PriceCondition == 0 && instructionTemp.BuyOrSell == Common.Enumerations.Order.BuySellFlag.S.ToString() && instructionTemp.InstructionType == Common.Enumerations.OrderPriceType.Limit)
                                 {
                                     var ltp = Convert.ToDecimal(LastTradedPrice);
 
@@ -3980,7 +3985,7 @@ namespace CommonFrontEnd.ViewModel.Order
                                     }
                                 }
 
-                                if (IsInstituteInstruction && (int)instructionTemp.PriceCondition == 0 && instructionTemp.BuyOrSell == "BUY" && instructionTemp.InstructionType == Common.Enumerations.OrderPriceType.Market)
+                                if (IsInstituteInstruction && (int)instructionTemp.PriceCondition == 0 && instructionTemp.BuyOrSell == Common.Enumerations.Order.BuySellFlag.B.ToString() && instructionTemp.InstructionType == Common.Enumerations.OrderPriceType.Market)
                                 {
                                     var ltp = Convert.ToDecimal(LastTradedPrice);
 
@@ -3997,7 +4002,7 @@ namespace CommonFrontEnd.ViewModel.Order
                                     }
                                 }
 
-                                if (IsInstituteInstruction && (int)instructionTemp.PriceCondition == 0 && instructionTemp.BuyOrSell == "SELL" && instructionTemp.InstructionType == Common.Enumerations.OrderPriceType.Market)
+                                if (IsInstituteInstruction && (int)instructionTemp.PriceCondition == 0 && instructionTemp.BuyOrSell == Common.Enumerations.Order.BuySellFlag.S.ToString() && instructionTemp.InstructionType == Common.Enumerations.OrderPriceType.Market)
                                 {
                                     var ltp = Convert.ToDecimal(LastTradedPrice);
 
@@ -4227,6 +4232,11 @@ namespace CommonFrontEnd.ViewModel.Order
         {
             DisplayIntervalMessage = string.Empty;
             TimeSpan span_time_per_slice;
+            if (string.IsNullOrWhiteSpace(startTime) || string.IsNullOrWhiteSpace(stopTime))
+            {
+                start_time = new DateTime();
+                return new TimeSpan();
+            }
             DateTime start = Convert.ToDateTime(startTime);
             DateTime stop = Convert.ToDateTime(stopTime);
 

@@ -829,9 +829,8 @@ namespace CommonFrontEnd.ViewModel.Order
                     // zero trigger in the DEL segment.
                     returnedSTlpOrder.TriggertRateString = returnedSTlpOrder.TriggertRate;
                     returnedSTlpOrder.TriggertRate = (orderResponseContract.TriggerPrice == 0 && orderResponseContract.Segment == Constants.OrderType.DEL) ? Constants.MarketWatch.NoDataFound : CommonFunctions.ChangeLimitRate((double)orderResponseContract.TriggerPrice, className);
-                    // Convert.ToDecimal throws when TriggertRate holds the no-data text rather
-                    // than a number.
-                    returnedSTlpOrder.TriggerRate_Sort = Convert.ToDecimal(returnedSTlpOrder.TriggertRate);
+                    // A TriggertRate holding the no-data text rather than a number sorts as zero.
+                    returnedSTlpOrder.TriggerRate_Sort = returnedSTlpOrder.TriggertRate == Constants.MarketWatch.NoDataFound ? 0.00M : Convert.ToDecimal(returnedSTlpOrder.TriggertRate);
                     returnedSTlpOrder.ClientID = orderResponseContract.ClientId;
                     returnedSTlpOrder.Time = Convert.ToDateTime(orderResponseContract.Time);
 

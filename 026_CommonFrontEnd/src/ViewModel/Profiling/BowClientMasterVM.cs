@@ -58,8 +58,8 @@ namespace CommonFrontEnd.ViewModel.Profiling
         private static ObservableCollection<BowClientProfilingModel> _BowClientMasterOrderCollection = new ObservableCollection<BowClientProfilingModel>();
         /// <summary>
         /// Static, so every instance of this view model shares one list.
-        /// funcBowClientMasterOrderCollection appends to it without clearing, so a second
-        /// construction adds the same clients again.
+        /// funcBowClientMasterOrderCollection clears it before refilling, so a second
+        /// construction rebuilds the same rows.
         /// </summary>
         public static ObservableCollection<BowClientProfilingModel> BowClientMasterOrderCollection
         {
@@ -124,6 +124,7 @@ namespace CommonFrontEnd.ViewModel.Profiling
             // with no status or type text. For example, 250 entries give "BowClient Master |
             // Count=250".
             titleBowClientMaster = "BowClient Master | Count=" + MasterSharedMemory.objBOWClientMasterDictBase.Count.ToString();
+            BowClientMasterOrderCollection.Clear();
             foreach (var item in MasterSharedMemory.objBOWClientMasterDictBase.Values)
             {
                 BowClientProfilingModel Obj = new BowClientProfilingModel();

@@ -580,6 +580,7 @@ namespace CommonFrontEnd.ViewModel
                     GenerateGraphByCmOrPreference(broadcast, out currentMultiplier);
                     if (sensexGraph != null && sensexGraph.GraphOverlayCanvas != null && _broadcastList.Any())
                     {
+                        graphGenerationStatus = true;
                         sensexGraph.GraphOverlayCanvas.Children.Clear();
                         GenerateGraph(Convert.ToInt32(prevclose));
                         // Stops at the first tick that hits the shrink event, because

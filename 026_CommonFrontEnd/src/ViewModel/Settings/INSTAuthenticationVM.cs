@@ -298,12 +298,12 @@ namespace CommonFrontEnd.ViewModel.Settings
                 INSTFileTime = INSTAuthenticationProcessor.iNSTFilesettingsModel.AutoReportGenIntervalTime.ToString();
                 // Each radio pair is set together so exactly one side is checked. If the text
                 // matches neither branch, both keep their previous static values.
-                if (INSTFileTime == "True")
+                if (INSTFileTime == "1")
                 {
                     Logindiff30mins = true;
                     Logindiff1Hour = false;
                 }
-                else if (INSTFileTime == "False")
+                else if (INSTFileTime == "2")
                 {
                     Logindiff30mins = false;
                     Logindiff1Hour = true;
@@ -311,12 +311,12 @@ namespace CommonFrontEnd.ViewModel.Settings
 
                 //DealerReference
                 DealerIdSelection = INSTAuthenticationProcessor.iNSTFilesettingsModel.DealerReferenceID.ToString();
-                if (DealerIdSelection == "True")
+                if (DealerIdSelection == "1")
                 {
                     DealerNameRadioBtn = true;
                     DealerIDRadioBtn = false;
                 }
-                else if (DealerIdSelection == "False")
+                else if (DealerIdSelection == "2")
                 {
                     DealerNameRadioBtn = false;
                     DealerIDRadioBtn = true;
@@ -324,14 +324,14 @@ namespace CommonFrontEnd.ViewModel.Settings
 
                 //Parent Setting 
                 ParentUploadSetting = INSTAuthenticationProcessor.iNSTFilesettingsModel.ParentFileUploadMethod.ToString();
-                // A null upload method falls back to "True", which selects BrowseFile.
+                // A null upload method falls back to "1", which selects BrowseFile.
                 if (ParentUploadSetting == null)
                 {
-                    ParentUploadSetting = "True";
+                    ParentUploadSetting = "1";
                 }
                 // Only one of BrowseFile and UploadFromPath is set here, and the other is not
                 // cleared.
-                if (ParentUploadSetting == "True")
+                if (ParentUploadSetting == "1")
                 {
                     BrowseFile = true;
                 }
@@ -505,11 +505,12 @@ namespace CommonFrontEnd.ViewModel.Settings
 
             //Timer interval
 
-            if (!string.IsNullOrEmpty(AutoRecallTimer))
+            int recallTimer;
+            if (!string.IsNullOrEmpty(AutoRecallTimer) && int.TryParse(AutoRecallTimer, out recallTimer))
             {
                 // The timer text must parse as an Int32 here, and again when the request is built
                 // below.
-                INSTAuthenticationProcessor.dummyiNSTFilesettingsModel.AutoRecallTimer = Convert.ToInt32(AutoRecallTimer);
+                INSTAuthenticationProcessor.dummyiNSTFilesettingsModel.AutoRecallTimer = recallTimer;
             }
             else
             {
@@ -658,9 +659,9 @@ namespace CommonFrontEnd.ViewModel.Settings
         {
             if (OutputFilePath != null)
             {
-                // Removes backslash, ~, #, %, &, *, braces and angle brackets anywhere in the
-                // output path. For example, "C:\out" becomes "C:out".
-                OutputFilePath = Regex.Replace(OutputFilePath, @"[\\~#%&*{}<>]", "");
+                // Removes ~, #, %, &, *, braces and angle brackets anywhere in the
+                // output path.
+                OutputFilePath = Regex.Replace(OutputFilePath, @"[~#%&*{}<>]", "");
             }
         }
 

@@ -187,11 +187,11 @@ namespace CommonFrontEnd.ViewModel.Settings
         private void TxtINSTPort2_TextChanged_DoWork(object obj)
         {
             INSTPort2Prod = Regex.Replace(INSTPort2Prod, Constants.NumberPattern, Constants.ConstInt0);
-            // A number outside the Int32 range makes Convert.ToInt32 throw on the next line, and
-            // nothing in this method catches it.
+            // A number outside the Int32 range is treated like a non-positive one and becomes
+            // ConstInt0.
             if (string.IsNullOrEmpty(INSTPort2Prod))
                 INSTPort2Prod = Constants.ConstInt0;
-            else if (!(Convert.ToInt32(INSTPort2Prod) > 0))
+            else if (!(int.TryParse(INSTPort2Prod, out int port) && port > 0))
                 INSTPort2Prod = Constants.ConstInt0;
         }
         public RelayCommand TxtINSTPort1_TextChanged => _TxtINSTPort1_TextChanged ?? (_TxtINSTPort1_TextChanged = new RelayCommand(TxtINSTPort1_TextChanged_DoWork));
@@ -200,7 +200,7 @@ namespace CommonFrontEnd.ViewModel.Settings
             INSTPort1Prod = Regex.Replace(INSTPort1Prod, Constants.NumberPattern, Constants.ConstInt0);
             if (string.IsNullOrEmpty(INSTPort1Prod))
                 INSTPort1Prod = Constants.ConstInt0;
-            else if (!(Convert.ToInt32(INSTPort1Prod) > 0))
+            else if (!(int.TryParse(INSTPort1Prod, out int port) && port > 0))
                 INSTPort1Prod = Constants.ConstInt0;
         }
         public RelayCommand TxtINSTPort3_TextChanged => _TxtINSTPort3_TextChanged ?? (_TxtINSTPort3_TextChanged = new RelayCommand(TxtINSTPort3_TextChanged_DoWork));
@@ -209,7 +209,7 @@ namespace CommonFrontEnd.ViewModel.Settings
             INSTPort3Prod = Regex.Replace(INSTPort3Prod, Constants.NumberPattern, Constants.ConstInt0);
             if (string.IsNullOrEmpty(INSTPort3Prod))
                 INSTPort3Prod = Constants.ConstInt0;
-            else if (!(Convert.ToInt32(INSTPort3Prod) > 0))
+            else if (!(int.TryParse(INSTPort3Prod, out int port) && port > 0))
                 INSTPort3Prod = Constants.ConstInt0;
         }
         public RelayCommand TxtINSTPort4_TextChanged => _TxtINSTPort4_TextChanged ?? (_TxtINSTPort4_TextChanged = new RelayCommand(TxtINSTPort4_TextChanged_DoWork));
@@ -218,7 +218,7 @@ namespace CommonFrontEnd.ViewModel.Settings
             INSTPort4Prod = Regex.Replace(INSTPort4Prod, Constants.NumberPattern, Constants.ConstInt0);
             if (string.IsNullOrEmpty(INSTPort4Prod))
                 INSTPort4Prod = Constants.ConstInt0;
-            else if (!(Convert.ToInt32(INSTPort4Prod) > 0))
+            else if (!(int.TryParse(INSTPort4Prod, out int port) && port > 0))
                 INSTPort4Prod = Constants.ConstInt0;
         }
         public RelayCommand CloseWindowOnEscCommand => _closeWindowOnEscCommand ?? (_closeWindowOnEscCommand = new RelayCommand(CloseWindowOnEscCommand_DoWork));

@@ -143,12 +143,11 @@ namespace CommonFrontEnd.ViewModel.Settings
             }
             else
             {
-                // Convert.ToInt16 throws FormatException or OverflowException on non-numeric or
-                // too large text, for example "abc" or "40000", before the range check is reached.
-                frequency = Convert.ToInt16(this.txtMarketReportFreqency);
+                // Non-numeric or too large text, for example "abc" or "40000", fails to parse or
+                // falls outside the range check below.
                 // Accepted range is 1 to 99 inclusive; 0, negatives and 100 upward are rejected
                 // with the same message as an empty value.
-                if (frequency <= 0 || frequency > 99)
+                if (!int.TryParse(this.txtMarketReportFreqency, out frequency) || frequency <= 0 || frequency > 99)
                 {
                     System.Windows.Forms.MessageBox.Show(b.wn.싯심(), b.wn.싧싘(), System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Hand);
                     return false;

@@ -322,8 +322,8 @@ namespace CommonFrontEnd.ViewModel
                     else
                     {
                         // This recomputes Reply for every row in the collection, not only row i.
-                        // Row i's Reply is read straight after. An FE block returns early and
-                        // leaves later rows' Reply as it was.
+                        // Row i's Reply is read straight after. An FE block sets that row's Reply
+                        // and the scan goes on to later rows.
                         BulkSplitChangeErrorHandling();
                         // Only rows with no error reply get the new price and remark and are
                         // queued for sending.
@@ -374,12 +374,13 @@ namespace CommonFrontEnd.ViewModel
                 // The message is reset for each row so one row's error does not carry over to the
                 // next.
                 ReplyMessage = string.Empty;
-                // When bulk modify of FE is not allowed, the scan stops here. Only the shared
-                // message is set, and no row Reply is updated.
+                // When bulk modify of FE is not allowed, this row gets the FE message as its
+                // Reply and the scan moves on to the next row.
                 if (sellPriceModel.InstructionStatus == InstructionStatus.FE && !InstitutionParentSplitInstructionViewModel.ButtonModifyValue)
                 {
                     ReplyMessage = Properties.Resources.FENotEnabledForModify;
-                    return;
+                    sellPriceModel.Reply = ReplyMessage;
+                    continue;
                 }
                 switch (sellPriceModel.InstructionStatus)
                 {

@@ -159,9 +159,8 @@ namespace CommonFrontEnd.ViewModel.Touchline
                     int nextOffset = previousOffset + Convert.ToInt32(objWatchListRecords.getField(previousOffset - 1, 2)) + 1;
 
                     string[] RecordSplitterArrayByPipe;
-                    // count numbers the legs across all rows and indexes the leg records for the
-                    // suspension, force-closure and ExCode fields. i indexes the row and is used
-                    // for every other leg field.
+                    // count numbers the legs across all rows and indexes the leg records for every
+                    // leg field. i indexes the row and is used for the quote record.
                     for (int i = 0, count = 0; i < RecordlimiterByComma.Length; i++)
                     {
                         SubscribeList.SubscribeScrip objSubscribeScrip = new SubscribeList.SubscribeScrip();
@@ -203,6 +202,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
                                 }
                                 else
                                 {
+                                    count++;
                                     continue;
                                 }
                             }
@@ -212,6 +212,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
                             // the row itself is still added.
                             if (objMarketwatchModel.Scriptcode0 != 0 && !ValidScripOrNot(objMarketwatchModel.Scriptcode0) && !string.IsNullOrEmpty(RecordSplitterArrayByComma[0]))
                             {
+                                count++;
                                 continue;
                             }
                             // Each length check guards the field index that follows it, so a short
@@ -240,102 +241,101 @@ namespace CommonFrontEnd.ViewModel.Touchline
                                 if (objPropertyInfo != null)
                                     objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + count][4], null);
                             }
-                            if (objWatchListRecords.records[previousOffset + i].Length > 14)
+                            if (objWatchListRecords.records[previousOffset + count].Length > 14)
                             {
                                 if (objType != null)
                                     objPropertyInfo = objType.GetProperty("SegmentName" + j.ToString());
                                 if (objPropertyInfo != null)
-                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + i][14], null);
+                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + count][14], null);
                             }
-                            if (objWatchListRecords.records[previousOffset + i].Length > 5)
+                            if (objWatchListRecords.records[previousOffset + count].Length > 5)
                             {
                                 if (objType != null)
                                     objPropertyInfo = objType.GetProperty("ExchangeName" + j.ToString());
                                 if (objPropertyInfo != null)
-                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + i][5], null);
+                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + count][5], null);
                             }
-                            if (objWatchListRecords.records[previousOffset + i].Length > 6)
+                            if (objWatchListRecords.records[previousOffset + count].Length > 6)
                             {
                                 if (objType != null)
                                     objPropertyInfo = objType.GetProperty("ScripName" + j.ToString());
                                 if (objPropertyInfo != null)
-                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + i][6], null);
+                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + count][6], null);
                             }
-                            if (objWatchListRecords.records[previousOffset + i].Length > 44)
+                            if (objWatchListRecords.records[previousOffset + count].Length > 44)
                             {
                                 if (objType != null)
                                     objPropertyInfo = objType.GetProperty("HigherDispRange" + j.ToString());
                                 if (objPropertyInfo != null)
-                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + i][44], null);
+                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + count][44], null);
                             }
-                            if (objWatchListRecords.records[previousOffset + i].Length > 43)
+                            if (objWatchListRecords.records[previousOffset + count].Length > 43)
                             {
                                 if (objType != null)
                                     objPropertyInfo = objType.GetProperty("LowerDispRange" + j.ToString());
                                 if (objPropertyInfo != null)
-                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + i][43], null);
+                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + count][43], null);
                             }
-                            if (objWatchListRecords.records[previousOffset + i].Length > 38)
+                            if (objWatchListRecords.records[previousOffset + count].Length > 38)
                             {
                                 if (objType != null)
                                     objPropertyInfo = objType.GetProperty("IsTradable" + j.ToString());
                                 if (objPropertyInfo != null)
-                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + i][38], null);
+                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + count][38], null);
                             }
-                            if (objWatchListRecords.records[previousOffset + i].Length > 59)
+                            if (objWatchListRecords.records[previousOffset + count].Length > 59)
                             {
                                 if (objType != null)
                                     objPropertyInfo = objType.GetProperty("IsWeeklyOptions" + j.ToString());
                                 if (objPropertyInfo != null)
-                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + i][59], null);
+                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + count][59], null);
                             }
-                            if (objWatchListRecords.records[previousOffset + i].Length > 47)
+                            if (objWatchListRecords.records[previousOffset + count].Length > 47)
                             {
                                 if (objType != null)
                                     objPropertyInfo = objType.GetProperty("IsBonusShare" + j.ToString());
                                 if (objPropertyInfo != null)
-                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + i][47], null);
+                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + count][47], null);
                             }
-                            if (objWatchListRecords.records[previousOffset + i].Length > 53)
+                            if (objWatchListRecords.records[previousOffset + count].Length > 53)
                             {
                                 if (objType != null)
                                     objPropertyInfo = objType.GetProperty("ListedOrBand" + j.ToString());
                                 if (objPropertyInfo != null)
-                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + i][53], null);
+                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + count][53], null);
                             }
-                            if (objWatchListRecords.records[previousOffset + i].Length > 40)
+                            if (objWatchListRecords.records[previousOffset + count].Length > 40)
                             {
                                 if (objType != null)
                                     objPropertyInfo = objType.GetProperty("IsPhysical" + j.ToString());
                                 if (objPropertyInfo != null)
-                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + i][40], null);
+                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + count][40], null);
                             }
                             // A record is treated as this spread kind only when field 2 is CA and
                             // field 3 is PS. In that case fields 72 to 74 are read as lot size,
-                            // tick size and multiplier, while the length checks test 64, 63 and
-                            // 62.
-                            if (objWatchListRecords.records[previousOffset + i].Length > 2 && objWatchListRecords.records[previousOffset + i][2] == MarketWatchModel.SpreadType.CA.ToString() && objWatchListRecords.records[previousOffset + i].Length > 3 && objWatchListRecords.records[previousOffset + i][3] == MarketWatchModel.SpreadType.PS.ToString())
+                            // tick size and multiplier, each guarded by its own length check.
+                            if (objWatchListRecords.records[previousOffset + count].Length > 2 && objWatchListRecords.records[previousOffset + count][2] == MarketWatchModel.SpreadType.CA.ToString() && objWatchListRecords.records[previousOffset + count].Length > 3 && objWatchListRecords.records[previousOffset + count][3] == MarketWatchModel.SpreadType.PS.ToString())
                             {
-                                if (objWatchListRecords.records[previousOffset + i].Length > 64)
+                                if (objWatchListRecords.records[previousOffset + count].Length > 72)
                                 {
                                     if (objType != null)
                                         objPropertyInfo = objType.GetProperty("LotSize" + j.ToString());
                                     if (objPropertyInfo != null)
-                                        objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + i][72], null);
+                                        objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + count][72], null);
                                 }
-                                if (objWatchListRecords.records[previousOffset + i].Length > 63)
+                                if (objWatchListRecords.records[previousOffset + count].Length > 73)
                                 {
                                     if (objType != null)
                                         objPropertyInfo = objType.GetProperty("TickSize" + j.ToString());
                                     if (objPropertyInfo != null)
-                                        objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + i][73], null);
+                                        objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + count][73], null);
                                 }
-                                if (objWatchListRecords.records[previousOffset + i].Length > 62)
+                                if (objWatchListRecords.records[previousOffset + count].Length > 74)
                                 {
                                     if (objType != null)
                                         objPropertyInfo = objType.GetProperty("Multiplier" + j.ToString());
                                     if (objPropertyInfo != null)
-                                        objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + i][74], null);
+                                        objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + count][74], null);
                                 }
 
                             }
@@ -343,164 +343,164 @@ namespace CommonFrontEnd.ViewModel.Touchline
                             {
                                 // For other records, the same fields 72 to 74, and field 75, are
                                 // read as price-tick and conversion details.
-                                if (objWatchListRecords.records[previousOffset + i].Length > 72)
+                                if (objWatchListRecords.records[previousOffset + count].Length > 72)
                                 {
                                     if (objType != null)
                                         objPropertyInfo = objType.GetProperty("PriceTickDenominator" + j.ToString());
                                     if (objPropertyInfo != null)
-                                        objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + i][72], null);
+                                        objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + count][72], null);
                                 }
-                                if (objWatchListRecords.records[previousOffset + i].Length > 73)
+                                if (objWatchListRecords.records[previousOffset + count].Length > 73)
                                 {
                                     if (objType != null)
                                         objPropertyInfo = objType.GetProperty("PriceTickNumerator" + j.ToString());
                                     if (objPropertyInfo != null)
-                                        objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + i][73], null);
+                                        objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + count][73], null);
                                 }
-                                if (objWatchListRecords.records[previousOffset + i].Length > 74)
+                                if (objWatchListRecords.records[previousOffset + count].Length > 74)
                                 {
                                     if (objType != null)
                                         objPropertyInfo = objType.GetProperty("PriceConversionRatio" + j.ToString());
                                     if (objPropertyInfo != null)
-                                        objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + i][74], null);
+                                        objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + count][74], null);
                                 }
-                                if (objWatchListRecords.records[previousOffset + i].Length > 75)
+                                if (objWatchListRecords.records[previousOffset + count].Length > 75)
                                 {
                                     if (objType != null)
                                         objPropertyInfo = objType.GetProperty("TimeToRecalculate" + j.ToString());
                                     if (objPropertyInfo != null)
-                                        objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + i][75], null);
+                                        objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + count][75], null);
                                 }
                             }
-                            if (objWatchListRecords.records[previousOffset + i].Length > 35)
+                            if (objWatchListRecords.records[previousOffset + count].Length > 35)
                             {
                                 if (objType != null)
                                     objPropertyInfo = objType.GetProperty("LTP" + j.ToString());
                                 if (objPropertyInfo != null)
-                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + i][35], null);
+                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + count][35], null);
                             }
-                            if (objWatchListRecords.records[previousOffset + i].Length > 33)
+                            if (objWatchListRecords.records[previousOffset + count].Length > 33)
                             {
                                 if (objType != null)
                                     objPropertyInfo = objType.GetProperty("UpperCircuitLimit" + j.ToString());
                                 if (objPropertyInfo != null)
-                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + i][33], null);
+                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + count][33], null);
                             }
-                            if (objWatchListRecords.records[previousOffset + i].Length > 39)
+                            if (objWatchListRecords.records[previousOffset + count].Length > 39)
                             {
                                 if (objType != null)
                                     objPropertyInfo = objType.GetProperty("PreOpenVolume" + j.ToString());
                                 if (objPropertyInfo != null)
-                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + i][39], null);
+                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + count][39], null);
                             }
-                            if (objWatchListRecords.records[previousOffset + i].Length > 50)
+                            if (objWatchListRecords.records[previousOffset + count].Length > 50)
                             {
                                 if (objType != null)
                                     objPropertyInfo = objType.GetProperty("IsINAV" + j.ToString());
                                 if (objPropertyInfo != null)
-                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + i][50], null);
+                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + count][50], null);
                             }
-                            if (objWatchListRecords.records[previousOffset + i].Length > 60)
+                            if (objWatchListRecords.records[previousOffset + count].Length > 60)
                             {
                                 if (objType != null)
                                     objPropertyInfo = objType.GetProperty("NoMarketData" + j.ToString());
                                 if (objPropertyInfo != null)
-                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + i][60], null);
+                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + count][60], null);
                             }
-                            if (objWatchListRecords.records[previousOffset + i].Length > 46)
+                            if (objWatchListRecords.records[previousOffset + count].Length > 46)
                             {
                                 if (objType != null)
                                     objPropertyInfo = objType.GetProperty("IsDelisted" + j.ToString());
                                 if (objPropertyInfo != null)
-                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + i][46], null);
+                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + count][46], null);
                             }
-                            if (objWatchListRecords.records[previousOffset + i].Length > 42)
+                            if (objWatchListRecords.records[previousOffset + count].Length > 42)
                             {
                                 if (objType != null)
                                     objPropertyInfo = objType.GetProperty("RBI" + j.ToString());
                                 if (objPropertyInfo != null)
-                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + i][42], null);
+                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + count][42], null);
                             }
-                            if (objWatchListRecords.records[previousOffset + i].Length > 52)
+                            if (objWatchListRecords.records[previousOffset + count].Length > 52)
                             {
                                 if (objType != null)
                                     objPropertyInfo = objType.GetProperty("TESTCode" + j.ToString());
                                 if (objPropertyInfo != null)
-                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + i][52], null);
+                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + count][52], null);
                             }
-                            // This sets the IsScripSuspended value a second time, now from field
-                            // 44, after the field 48 assignment above.
-                            if (objWatchListRecords.records[previousOffset + i].Length > 44)
+                            // This sets the IsScripSuspended value a second time, again from
+                            // field 48, as in the assignment above.
+                            if (objWatchListRecords.records[previousOffset + count].Length > 48)
                             {
                                 if (objType != null)
                                     objPropertyInfo = objType.GetProperty("IsScripSuspended" + j.ToString());
                                 if (objPropertyInfo != null)
-                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + i][44], null);
+                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + count][48], null);
                             }
-                            if (objWatchListRecords.records[previousOffset + i].Length > 45)
+                            if (objWatchListRecords.records[previousOffset + count].Length > 45)
                             {
                                 if (objType != null)
                                     objPropertyInfo = objType.GetProperty("IsTrade2Trade" + j.ToString());
                                 if (objPropertyInfo != null)
-                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + i][45], null);
+                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + count][45], null);
                             }
-                            if (objWatchListRecords.records[previousOffset + i].Length > 25)
+                            if (objWatchListRecords.records[previousOffset + count].Length > 25)
                             {
                                 if (objType != null)
                                     objPropertyInfo = objType.GetProperty("NoDelivery" + j.ToString());
                                 if (objPropertyInfo != null)
-                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + i][25], null);
+                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + count][25], null);
                             }
-                            if (objWatchListRecords.records[previousOffset + i].Length > 26)
+                            if (objWatchListRecords.records[previousOffset + count].Length > 26)
                             {
                                 if (objType != null)
                                     objPropertyInfo = objType.GetProperty("NoReporting" + j.ToString());
                                 if (objPropertyInfo != null)
-                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + i][26], null);
+                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + count][26], null);
                             }
-                            if (objWatchListRecords.records[previousOffset + i].Length > 33)
+                            if (objWatchListRecords.records[previousOffset + count].Length > 33)
                             {
                                 if (objType != null)
                                     objPropertyInfo = objType.GetProperty("RFS" + j.ToString());
                                 if (objPropertyInfo != null)
-                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + i][33], null);
+                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + count][33], null);
                             }
-                            if (objWatchListRecords.records[previousOffset + i].Length > 66)
+                            if (objWatchListRecords.records[previousOffset + count].Length > 66)
                             {
                                 if (objType != null)
                                     objPropertyInfo = objType.GetProperty("ScalingFactor" + j.ToString());
                                 if (objPropertyInfo != null)
-                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + i][66], null);
+                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + count][66], null);
                             }
-                            if (objWatchListRecords.records[previousOffset + i].Length > 67)
+                            if (objWatchListRecords.records[previousOffset + count].Length > 67)
                             {
                                 if (objType != null)
                                     objPropertyInfo = objType.GetProperty("AssetType" + j.ToString());
                                 if (objPropertyInfo != null)
-                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + i][67], null);
+                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + count][67], null);
                             }
-                            if (objWatchListRecords.records[previousOffset + i].Length > 68)
+                            if (objWatchListRecords.records[previousOffset + count].Length > 68)
                             {
                                 if (objType != null)
                                     objPropertyInfo = objType.GetProperty("PriceDivisor" + j.ToString());
                                 if (objPropertyInfo != null)
-                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + i][68], null);
+                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + count][68], null);
                             }
-                            if (objWatchListRecords.records[previousOffset + i].Length > 69)
+                            if (objWatchListRecords.records[previousOffset + count].Length > 69)
                             {
                                 if (objType != null)
                                     objPropertyInfo = objType.GetProperty("QuoteMultiplier" + j.ToString());
                                 if (objPropertyInfo != null)
-                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + i][69], null);
+                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + count][69], null);
                             }
                             // OptionType is read from field 69, the same field used for
                             // QuoteMultiplier.
-                            if (objWatchListRecords.records[previousOffset + i].Length > 69)
+                            if (objWatchListRecords.records[previousOffset + count].Length > 69)
                             {
                                 if (objType != null)
                                     objPropertyInfo = objType.GetProperty("OptionType" + j.ToString());
                                 if (objPropertyInfo != null)
-                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + i][69], null);
+                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + count][69], null);
                             }
                             // Index is the running leg count, not the row number. The model keeps
                             // the value from its last leg.
@@ -606,26 +606,26 @@ namespace CommonFrontEnd.ViewModel.Touchline
                                 objMarketwatchModel.ExpiryDateL0 = GetExpiryDate(objMarketwatchModel.Scriptcode0, CommonFrontEnd.Common.Enumerations.Order.Exchanges.ZALVITRO.ToString(), segmentId);
 
                             }
-                            if (objWatchListRecords.records[previousOffset + i].Length > 41)
+                            if (objWatchListRecords.records[previousOffset + count - 1].Length > 41)
                             {
                                 if (objType != null)
                                     objPropertyInfo = objType.GetProperty("HighLimit" + j.ToString());
                                 if (objPropertyInfo != null)
-                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + i][41], null);
+                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + count - 1][41], null);
                             }
-                            if (objWatchListRecords.records[previousOffset + i].Length > 13)
+                            if (objWatchListRecords.records[previousOffset + count - 1].Length > 13)
                             {
                                 if (objType != null)
                                     objPropertyInfo = objType.GetProperty("QtyL" + j.ToString());
                                 if (objPropertyInfo != null)
-                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + i][13], null);
+                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + count - 1][13], null);
                             }
-                            if (objWatchListRecords.records[previousOffset + i].Length > 7)
+                            if (objWatchListRecords.records[previousOffset + count - 1].Length > 7)
                             {
                                 if (objType != null)
                                     objPropertyInfo = objType.GetProperty("PriceL" + j.ToString());
                                 if (objPropertyInfo != null)
-                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + i][7], null);
+                                    objPropertyInfo.SetValue(objMarketwatchModel, objWatchListRecords.records[previousOffset + count - 1][7], null);
                             }
                             //for changing properties values
                             if (objType != null)
@@ -689,9 +689,10 @@ namespace CommonFrontEnd.ViewModel.Touchline
                     {
                         exchCode = x.Key;
 
-                        // This indexer runs before the ContainsKey check below, so a code that is
-                        // missing from objScripMasterDictAll throws here. No catch exists in this
-                        // method.
+                        // A code that is missing from objScripMasterDictAll is skipped before the
+                        // indexer runs. No catch exists in this method.
+                        if (!MasterSharedMemory.objScripMasterDictAll.ContainsKey(exchCode))
+                            continue;
                         segmentNo = MasterSharedMemory.objScripMasterDictAll[exchCode].segmentNo;
 
                         if (segmentNo == (int)Constants.Segment.Equity || segmentNo == (int)Constants.Segment.AllIndex || segmentNo == (int)Constants.Segment.ETF || segmentNo == Constants.MutualFundSegment)

@@ -570,13 +570,13 @@ namespace CommonFrontEnd.ViewModel.Touchline
                 if (objRecordHelper.records[1].Length > 2 && objRecordHelper.records[1][2] == ConstantStrings.swxMsgCode_OLD &&
                     objRecordHelper.records[1].Length > 3 && objRecordHelper.records[1][3] == ConstantStrings.reqType)
                 {
-                    if (objRecordHelper.records[1].Length > 62)
+                    if (objRecordHelper.records[1].Length > 74)
                         model1.VolAsk0 = objRecordHelper.records[1][74];
 
-                    if (objRecordHelper.records[1].Length > 64)
+                    if (objRecordHelper.records[1].Length > 72)
                         model1.LowerLPPRange0 = objRecordHelper.records[1][72];
 
-                    if (objRecordHelper.records[1].Length > 63)
+                    if (objRecordHelper.records[1].Length > 73)
                         model1.UpperLPPRange0 = objRecordHelper.records[1][73];
                 }
                 else
@@ -606,7 +606,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
                        objRecordHelper.records[1].Length > 19 &&
                         objRecordHelper.records[1][19] != ConstantStrings.hyphen && objRecordHelper.records[1][19] != ConstantStrings.zero)
                         model1.Spread0 = (Convert.ToDouble(objRecordHelper.records[1][19]) -
-                            Convert.ToDouble(objRecordHelper.records[1][16])).ToString(ConstantStrings.hyphen);
+                            Convert.ToDouble(objRecordHelper.records[1][16])).ToString();
                 }
 
 

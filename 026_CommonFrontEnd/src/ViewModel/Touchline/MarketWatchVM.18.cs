@@ -257,21 +257,21 @@ namespace CommonFrontEnd.ViewModel.Touchline
                         // 3, and that choice then applies to every leg in the loop.
                         if (objRecordHelper.records[1].Length > 2 && objRecordHelper.records[1][2] == ScripCaptions.CaptionNSE && objRecordHelper.records[1].Length > 3 && objRecordHelper.records[1][3] == Constants.CaptionBOW.Cap_EQ)
                         {
-                            if (objRecordHelper.records[i + 1].Length > 62)
+                            if (objRecordHelper.records[i + 1].Length > 74)
                             {
                                 if (info != null)
                                     prop = info.GetProperty(CommonAppImgConstants.MW_LastBidPrice + i);
                                 if (prop != null)
                                     prop.SetValue(objMarketWatchModel, objRecordHelper.records[i + 1][74]);
                             }
-                            if (objRecordHelper.records[i + 1].Length > 64)
+                            if (objRecordHelper.records[i + 1].Length > 72)
                             {
                                 if (info != null)
                                     prop = info.GetProperty(CommonAppImgConstants.MW_BestAskPrice1 + i);
                                 if (prop != null)
                                     prop.SetValue(objMarketWatchModel, objRecordHelper.records[i + 1][72]);
                             }
-                            if (objRecordHelper.records[i + 1].Length > 63)
+                            if (objRecordHelper.records[i + 1].Length > 73)
                             {
                                 if (info != null)
                                     prop = info.GetProperty(CommonAppImgConstants.MW_BestBidQty1 + i);
@@ -470,9 +470,9 @@ namespace CommonFrontEnd.ViewModel.Touchline
                             if (prop != null)
                                 prop.SetValue(objMarketWatchModel, objRecordHelper.records[i + 1][41]);
                         }
-                        // The strike handling looks only at leg 0's scrip code, once per pass
-                        // through the leg loop, after that leg's fields are set.
-                        if (CommonFunctions.GetSegmentID(objMarketWatchModel.Scriptcode0) == SegmentIdConstant.FONO)
+                        // The strike handling looks only at leg 0's scrip code, once, in the
+                        // first pass through the leg loop, after that leg's fields are set.
+                        if (i == 0 && CommonFunctions.GetSegmentID(objMarketWatchModel.Scriptcode0) == SegmentIdConstant.FONO)
                         {
                             // For the instrument types listed here the strike is cleared rather
                             // than scaled. The comparison ignores case.
@@ -491,7 +491,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
                                 objMarketWatchModel.StrikePriceL0 = string.Format(CommonConstants.StrikePriceFormat, strikePrice);
                             }
                         }
-                        else if (CommonFunctions.GetSegmentID(objMarketWatchModel.Scriptcode0) == SegmentIdConstant.CDS)
+                        else if (i == 0 && CommonFunctions.GetSegmentID(objMarketWatchModel.Scriptcode0) == SegmentIdConstant.CDS)
                         {
                             string[] instrument = { CaptionBOW.Cap_OI, CaptionBOW.Cap_IC };
                             string instrumenttype = CommonFunctions.GetInstrumentType((long)objMarketWatchModel.Scriptcode0, 1);
@@ -741,8 +741,10 @@ namespace CommonFrontEnd.ViewModel.Touchline
                     char[] delimiterGroup = { '-' };
                     // The split happens at the first '-' only, so "Movers-Group A-B" gives
                     // "Movers" and "Group A-B". A value with no '-' yields a single element, and
-                    // strVal[1] then throws IndexOutOfRangeException.
+                    // the tab is then not loaded.
                     string[] strVal = tabname1.Split(delimiterGroup, 2);
+                    if (strVal.Length < 2)
+                        return;
                     string MarketMoverName = strVal[0];
                     // After the split, every NoSpareValue in the group part is replaced with
                     // NAstring before loading.
@@ -793,6 +795,8 @@ namespace CommonFrontEnd.ViewModel.Touchline
                             string MarketMoverName = "", GroupName = "";
                             char[] delimiterGroup = { '-' };
                             string[] strVal = tabNames.Split(delimiterGroup, 2);
+                            if (strVal.Length < 2)
+                                continue;
                             MarketMoverName = strVal[0];
                             GroupName = strVal[1].Replace(CommonAppImgConstants.NoSpareValue, CommonAppImgConstants.NAstring);
                             CheckNLoadMarketMoversProfile(MarketMoverName, GroupName, tabTypes);

@@ -400,10 +400,12 @@ namespace CommonFrontEnd.ViewModel.Touchline
                         }
                     }
 
-                    // Whatever the stored user profile was, the combo is set to MarketWatch1 or
-                    // MarketWatchExchange when one is present. IndexOf(null) gives -1 when neither
+                    // The combo is set to the stored user profile when it is present, otherwise to
+                    // MarketWatch1 or MarketWatchExchange. IndexOf(null) gives -1 when neither
                     // exists.
-                    int index = ScripProfilingCombo.IndexOf(ScripProfilingCombo.Where(profile => profile.ToUpper() == MarketWatchModel.DefaultProfileName.MarketWatch1.ToString().ToUpper() || profile.ToUpper() == MarketWatchModel.DefaultProfileName.MarketWatchExchange.ToString().ToUpper()).FirstOrDefault());
+                    int index = ScripProfilingCombo.IndexOf(value);
+                    if (index == -1)
+                        index = ScripProfilingCombo.IndexOf(ScripProfilingCombo.Where(profile => profile.ToUpper() == MarketWatchModel.DefaultProfileName.MarketWatch1.ToString().ToUpper() || profile.ToUpper() == MarketWatchModel.DefaultProfileName.MarketWatchExchange.ToString().ToUpper()).FirstOrDefault());
                     if (index >= 0)
                         ScripProfComboSelectedItem = ScripProfilingCombo[index];
                 }

@@ -72,15 +72,15 @@ namespace CommonFrontEnd.ViewModel.Touchline
                     // smaller than the rounding step gives null.
                     if (_tFValue > Convert.ToDouble(ObjTouchlineDataCollection[indexthis].Formula0))
                     {
-                        ObjTouchlineDataCollection[index].IsFormula0 = true;
+                        ObjTouchlineDataCollection[indexthis].IsFormula0 = true;
                     }
                     else if (_tFValue < Convert.ToDouble(ObjTouchlineDataCollection[indexthis].Formula0))
                     {
-                        ObjTouchlineDataCollection[index].IsFormula0 = false;
+                        ObjTouchlineDataCollection[indexthis].IsFormula0 = false;
                     }
                     else
                     {
-                        ObjTouchlineDataCollection[index].IsFormula0 = null;
+                        ObjTouchlineDataCollection[indexthis].IsFormula0 = null;
                     }
                 }
 
@@ -113,15 +113,15 @@ namespace CommonFrontEnd.ViewModel.Touchline
                     // is unchanged after rounding.
                     if (_tFValue > Convert.ToDouble(ObjTouchlineDataCollection[indexthis].Formula1))
                     {
-                        ObjTouchlineDataCollection[index].IsFormula1 = true;
+                        ObjTouchlineDataCollection[indexthis].IsFormula1 = true;
                     }
                     else if (_tFValue < Convert.ToDouble(ObjTouchlineDataCollection[indexthis].Formula1))
                     {
-                        ObjTouchlineDataCollection[index].IsFormula1 = false;
+                        ObjTouchlineDataCollection[indexthis].IsFormula1 = false;
                     }
                     else
                     {
-                        ObjTouchlineDataCollection[index].IsFormula1 = null;
+                        ObjTouchlineDataCollection[indexthis].IsFormula1 = null;
                     }
                 }
 
@@ -153,15 +153,15 @@ namespace CommonFrontEnd.ViewModel.Touchline
                     // unchanged after rounding.
                     if (_tFValue > Convert.ToDouble(ObjTouchlineDataCollection[indexthis].Formula2))
                     {
-                        ObjTouchlineDataCollection[index].IsFormula2 = true;
+                        ObjTouchlineDataCollection[indexthis].IsFormula2 = true;
                     }
                     else if (_tFValue < Convert.ToDouble(ObjTouchlineDataCollection[indexthis].Formula2))
                     {
-                        ObjTouchlineDataCollection[index].IsFormula2 = false;
+                        ObjTouchlineDataCollection[indexthis].IsFormula2 = false;
                     }
                     else
                     {
-                        ObjTouchlineDataCollection[index].IsFormula2 = null;
+                        ObjTouchlineDataCollection[indexthis].IsFormula2 = null;
                     }
                 }
 
@@ -193,15 +193,15 @@ namespace CommonFrontEnd.ViewModel.Touchline
                     // unchanged after rounding.
                     if (_tFValue > Convert.ToDouble(ObjTouchlineDataCollection[indexthis].Formula3))
                     {
-                        ObjTouchlineDataCollection[index].IsFormula3 = true;
+                        ObjTouchlineDataCollection[indexthis].IsFormula3 = true;
                     }
                     else if (_tFValue < Convert.ToDouble(ObjTouchlineDataCollection[indexthis].Formula3))
                     {
-                        ObjTouchlineDataCollection[index].IsFormula3 = false;
+                        ObjTouchlineDataCollection[indexthis].IsFormula3 = false;
                     }
                     else
                     {
-                        ObjTouchlineDataCollection[index].IsFormula3 = null;
+                        ObjTouchlineDataCollection[indexthis].IsFormula3 = null;
                     }
                 }
 
@@ -234,15 +234,15 @@ namespace CommonFrontEnd.ViewModel.Touchline
                     // unchanged after rounding.
                     if (_tFValue > Convert.ToDouble(ObjTouchlineDataCollection[indexthis].Formula4))
                     {
-                        ObjTouchlineDataCollection[index].IsFormula4 = true;
+                        ObjTouchlineDataCollection[indexthis].IsFormula4 = true;
                     }
                     else if (_tFValue < Convert.ToDouble(ObjTouchlineDataCollection[indexthis].Formula4))
                     {
-                        ObjTouchlineDataCollection[index].IsFormula4 = false;
+                        ObjTouchlineDataCollection[indexthis].IsFormula4 = false;
                     }
                     else
                     {
-                        ObjTouchlineDataCollection[index].IsFormula4 = null;
+                        ObjTouchlineDataCollection[indexthis].IsFormula4 = null;
                     }
                 }
             }

@@ -139,7 +139,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
 
                     item.OpenRateL0 = (scripDetails.openRateL / Math.Pow(10, DecimalPnt)).ToString();
                     item.BRP = (scripDetails.BRP / Math.Pow(10, DecimalPnt)).ToString();
-                    item.CloseRateL0 = Convert.ToDouble(CommonFunctions.GetDecimalVal(scripDetails.closeRateL, DecimalPnt) == CommonVariables.ZERO ? CommonVariables.str_NA : CommonFunctions.GetDecimalVal(scripDetails.closeRateL, DecimalPnt));
+                    item.CloseRateL0 = Convert.ToDouble(CommonFunctions.GetDecimalVal(scripDetails.closeRateL, DecimalPnt) == CommonVariables.ZERO ? CommonVariables.ZERO : CommonFunctions.GetDecimalVal(scripDetails.closeRateL, DecimalPnt));
                     item.HighRateL0 = (scripDetails.highRateL / Math.Pow(10, DecimalPnt)).ToString();
                     item.LowRateL0 = (scripDetails.lowRateL / Math.Pow(10, DecimalPnt)).ToString();
                     item.TotBuyQtyL0 = scripDetails.totBuyQtyL;
@@ -192,13 +192,13 @@ namespace CommonFrontEnd.ViewModel.Touchline
                     item.LowerCtLmt0 = CommonVariables.ZERO;
                     item.CloseRateL0 = 0;
                     item.TotTradedValL0 = CommonVariables.ZERO;
+                    item.FiftyTwoHigh0 = CommonVariables.ZERO;
+                    item.FiftyTwoLow0 = CommonVariables.ZERO;
                 }
 
                 // This runs whether or not details were supplied, so every row passed in here
                 // becomes visible.
                 item.IsVisible = true;
-                item.FiftyTwoHigh0 = CommonVariables.ZERO;
-                item.FiftyTwoLow0 = CommonVariables.ZERO;
             }
             catch (Exception)
             {

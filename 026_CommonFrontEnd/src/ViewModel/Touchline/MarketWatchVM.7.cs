@@ -1076,10 +1076,12 @@ namespace CommonFrontEnd.ViewModel.Touchline
 				{
 					ObjTouchlineDataCollection[index].SLBYIELD0 = scripDetails.slbYeild.ToString();
 				}
-				// The spread uses the bid and ask captured at the start of the call (num, num2),
-				// not the freshly written rates. Both must be present and non-zero. For example,
+				// The spread uses the bid and ask just written to the row (num, num2 are reloaded
+				// here). Both must be present and non-zero. For example,
 				// 101.50 minus 101.25 gives 0.25. The previous spread is parsed before the cell is
 				// rewritten, so the up or down flag compares old against new.
+				num = (!string.IsNullOrEmpty(ObjTouchlineDataCollection[index].BuyRate10)) ? new double?(Convert.ToDouble(ObjTouchlineDataCollection[index].BuyRate10)) : null;
+				num2 = (!string.IsNullOrEmpty(ObjTouchlineDataCollection[index].SellRate10)) ? new double?(Convert.ToDouble(ObjTouchlineDataCollection[index].SellRate10)) : null;
 				if (num.HasValue && num2.HasValue && num.GetValueOrDefault() != 0.0 && num2.GetValueOrDefault() != 0.0)
 				{
 					double result15 = 0.0;

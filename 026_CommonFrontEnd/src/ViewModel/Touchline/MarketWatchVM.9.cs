@@ -614,8 +614,8 @@ namespace CommonFrontEnd.ViewModel.Touchline
                 {
                     ExceptionUtility.LogError(ex, -1, String.Empty); //Log Exception.'-1' is specified for non logged-in users.
                     // On an exception this return runs only after the finally block, and it skips
-                    // the ReleaseMutex at the end of the method, so the mutex stays held by this
-                    // thread.
+                    // the ReleaseMutex at the end of the method, so the mutex is released here.
+                    MainWindowVM.TLMutex.ReleaseMutex();
                     return;
                 }
                 finally

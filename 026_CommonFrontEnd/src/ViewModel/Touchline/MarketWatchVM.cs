@@ -201,7 +201,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
         }
         #endregion
         #region Market Watch Collection User Defined Market Header
-        public ObservableCollection<MarketWatchModel> ObjTouchlineDataCollection { get { return _objTouchlineDataCollection; } set { _objTouchlineDataCollection = value; NotifyStaticPropertyChanged("ObjTouchlineDataCollection"); } }
+        public ObservableCollection<MarketWatchModel> ObjTouchlineDataCollection { get { return _objTouchlineDataCollection; } set { _objTouchlineDataCollection = value; NotifyPropertyChanged("ObjTouchlineDataCollection"); } }
         #endregion
         #region Maintaining number of legs
         public int LegCount

@@ -806,7 +806,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
                         if (objPropertyY != null && objPropertyY.GetValue(objMarketWatchModelY) != null && (objPropertyY.GetValue(objMarketWatchModelY)).ToString() != StringUtils.EmptyStr)
                             stringValueY = objPropertyY.GetValue(objMarketWatchModelY).ToString();
 
-                        result = valueX.CompareTo(valueY);
+                        result = Data_Sorting(stringValueX, stringValueY, 2);
                         break;
 
                     case StringUtils.MarketLot:
@@ -819,7 +819,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
                         if (objPropertyY != null && objPropertyY.GetValue(objMarketWatchModelY) != null && (objPropertyY.GetValue(objMarketWatchModelY)).ToString() != StringUtils.EmptyStr)
                             stringValueY = objPropertyY.GetValue(objMarketWatchModelY).ToString();
 
-                        result = valueX.CompareTo(valueY);
+                        result = Data_Sorting(stringValueX, stringValueY, 2);
                         break;
 
                     case StringUtils.ISIN:
@@ -845,7 +845,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
                         if (objPropertyY != null && objPropertyY.GetValue(objMarketWatchModelY) != null && (objPropertyY.GetValue(objMarketWatchModelY)).ToString() != StringUtils.EmptyStr)
                             stringValueY = objPropertyY.GetValue(objMarketWatchModelY).ToString();
 
-                        result = valueX.CompareTo(valueY);
+                        result = Data_Sorting(stringValueX, stringValueY, 2);
                         break;
 
                     case StringUtils.Yield:
@@ -858,7 +858,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
                         if (objPropertyY != null && objPropertyY.GetValue(objMarketWatchModelY) != null && (objPropertyY.GetValue(objMarketWatchModelY)).ToString() != StringUtils.EmptyStr)
                             stringValueY = objPropertyY.GetValue(objMarketWatchModelY).ToString();
 
-                        result = valueX.CompareTo(valueY);
+                        result = Data_Sorting(stringValueX, stringValueY, 2);
                         break;
 
                     case StringUtils.LastUpdatedTime:

@@ -34,6 +34,13 @@ namespace CommonFrontEnd.Tests
 
                 Assert.Equal(new[] { "18500", "18600" }, selector.getStrikePrices("NIFTY", "29-Apr-2019"));
                 Assert.Equal(new[] { "CE", "PE" }, selector.GetOptionTypes("NIFTY", "29-Apr-2019"));
+
+                // A strike cleared, as a reloaded strike list does, leaves the chosen expiry.
+                selector.VMselectedOption = "NIFTY";
+                selector.StrikePrcSelected = "18500";
+                selector.StrikePrcSelected = null;
+                Assert.Null(selector.StrikePrcSelected);
+                Assert.Equal("29-Apr-2019", selector.ExpDateSelected);
             }
             finally
             {

@@ -256,7 +256,7 @@ namespace CommonFrontEnd.ViewModel.UserControlVM
                     }
                 }
                 else if (value == null)
-                    _expdateSelected = value;
+                    _strikePrcSelected = value;
             }
         }
 

@@ -603,7 +603,7 @@ namespace CommonFrontEnd.ViewModel.UserControlVM
                     changeCompNm = false;
                     DataRow[] SelectScripCode;
                     int IndexNSE = mobjUtilityScip.DTEXMKTINSTNMwise.Tables.IndexOf(BowConstants.EX_NSE_VALUE + "_" + BowConstants.MKT_EQUITY_VALUE + "_");
-                    SelectScripCode = mobjUtilityScip.DTEXMKTINSTNMwise.Tables[IndexNSE].Select("scripcode = '" + Value + "'");
+                    SelectScripCode = mobjUtilityScip.DTEXMKTINSTNMwise.Tables[IndexNSE].Select("series = '" + Value + "'");
                     if (SelectScripCode.Count() > 0)
                     {
                         // The old tables are cleared before new ones are assigned, so controls

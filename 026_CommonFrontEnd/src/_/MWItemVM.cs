@@ -339,7 +339,8 @@ namespace CommonFrontEnd.ViewModel.Order
                         ScripSelectedCode = (long)selectedScript;
                 }
                 else if (ScripSelectedSegment == Common.Enumerations.Order.ScripSegment.Derivative.ToString() ||
-                    ScripSelectedSegment == Common.Enumerations.Order.ScripSegment.Currency.ToString())
+                    ScripSelectedSegment == Common.Enumerations.Order.ScripSegment.Currency.ToString() ||
+                    ScripSelectedSegment == Common.Enumerations.Order.ScripSegment.Commodity.ToString())
                 {
                     if (ScripCodeList.Contains((long)selectedScript))
                         ScripCodeSelected = (long)selectedScript;

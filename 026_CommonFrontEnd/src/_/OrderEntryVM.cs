@@ -118,11 +118,8 @@ namespace CommonFrontEnd.ViewModel.Order
                             // skips blocked clients.
                             if (pmsacc != null && pmsacc == Properties.Resources.ConfigValueYES)
                             {
-                                if (!string.IsNullOrEmpty(ShortClientSelectedText))
+                                if (ClientProfilingVM.GetInstance.ObjClientCollection.Any(x => x.FullLoginId == ShortClientSelectedText))
                                 {
-                                    // FirstOrDefault is dereferenced without a check, so an id
-                                    // missing from the collection throws and the catch at the end
-                                    // leaves the fields half filled.
                                     ClientName = ClientProfilingVM.GetInstance.ObjClientCollection.Where(x => x.FullLoginId == ShortClientSelectedText).FirstOrDefault().CompleteClientId;
                                     if (ScripSelectedSegment == Properties.Resources.SegmentDerivative)
                                         txtParticipantCode = ClientProfilingVM.GetInstance.ObjClientCollection.Where(x => x.FullLoginId == ShortClientSelectedText).FirstOrDefault().CPCodeDerivative;
@@ -183,10 +180,9 @@ namespace CommonFrontEnd.ViewModel.Order
                             }
                             else
                             {
-                                // The count covers all unblocked clients, not the selected one, so
-                                // a selected id that is blocked or absent makes the next line
-                                // throw.
-                                int clntCount = MasterSharedMemory.objClientMasterDict.Values.Where(x => x.IsBlocked == false).Count();
+                                // The count covers only unblocked clients with the selected id, so
+                                // a selected id that is blocked or absent takes the clearing branch.
+                                int clntCount = MasterSharedMemory.objClientMasterDict.Values.Where(x => x.IsBlocked == false && x.FullLoginId == ShortClientSelectedText).Count();
                                 if (clntCount > 0)
                                 {
                                     ClientName = MasterSharedMemory.objClientMasterDict.Values.Where(x => x.IsBlocked == false && x.FullLoginId == ShortClientSelectedText).FirstOrDefault().CompleteClientId;

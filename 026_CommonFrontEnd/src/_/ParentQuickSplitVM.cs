@@ -291,7 +291,9 @@ namespace 슥
                         // is not checked.
                         if (string.IsNullOrEmpty(item.ConditionPrice))
                         {
-                            item.InstructionStatus = b.wn.쌏쌟();
+                            isPriceValid = false;
+                            _validationMessage = b.wn.쌏쌟();
+                            item.InstructionStatus = _validationMessage;
                         }
                         else
                         {
@@ -400,6 +402,7 @@ namespace 슥
                         {
                             ParentQuickSplitCollection.RemoveAt(index);
                         }
+                        SelectedQuickSplitInstructionList.RemoveAt(0);
                     }
                     // The total is recalculated so that it reflects only the rows that remain.
                     CalculateTotalValue();

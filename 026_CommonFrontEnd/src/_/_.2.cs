@@ -561,7 +561,7 @@ namespace CommonFrontEnd.ViewModel.Order
             {
                 // The text composition handler passes the typed text to the quantity check so the
                 // message updates as the user types.
-                return 싢쌀 ?? (싢쌀 = new CommonFrontEnd.Common.RelayCommand<TextCompositionEventArgs>(슥));
+                return 싢쌀 ?? (싢쌀 = new CommonFrontEnd.Common.RelayCommand<TextCompositionEventArgs>(e => 슥(e?.Text)));
             }
         }
 

@@ -334,14 +334,14 @@ namespace CommonFrontEnd.ViewModel.Order
 
                         // When no code resolves from the symbol, the first entry of ScripCodeLst
                         // is used, and its symbol is looked up as ZALVITRO equity whatever the segment
-                        // is. An empty list throws here.
-                        if (cmbCode == 0)
+                        // is. An empty list leaves the code at 0.
+                        if (cmbCode == 0 && ScripCodeLst.Count > 0)
                         {
                             cmbCode = ScripCodeLst[0];
                             scrip = CommonFunctions.GetScripId(cmbCode, CommonFrontEnd.Common.Enumerations.Exchange.ZALVITRO, CommonFrontEnd.Common.Enumerations.Segment.Equity);
                         }
 
-                        if (MasterSharedMemory.objScripMasterDictMap.ContainsKey(scrip) &&
+                        if (scrip != null && MasterSharedMemory.objScripMasterDictMap.ContainsKey(scrip) &&
                             !CommonFunctions.ScripBlockLst.Contains(MasterSharedMemory.objScripMasterDictAll[cmbCode].GroupName) &&
                             !MasterSharedMemory.TempBlockList.Contains(cmbCode))
                             cmbCode = MasterSharedMemory.objScripMasterDictMap[scrip];

@@ -110,15 +110,14 @@ namespace CommonFrontEnd.ViewModel.Order
 
                         if (IntrTypeSelected == Enumerations.Order.DervInstrumentType.PairOption.ToString())
                         {
-                            // In this condition && binds tighter than ||, so the BestHab == MT
-                            // test applies only to the FUTIDX comparison; FUTSTK, OPTIDX and
-                            // OPTSTK rows pass whatever their BestHab value.
+                            // The inner brackets keep the BestHab == MT test applied to all four
+                            // instrument type comparisons.
                             foreach (var drBase in MasterSharedMemory.objMasterDerivativeDictBaseZALVITRO.Values.Cast<DerivativeMasterBase>().Where
                                 (a => a.BestHab == Selected_ExchangeSegment.MT.ToString() &&
-                                    a.InstrumentType == DerivativeInstrumentType.FUTIDX.ToString() ||
+                                    (a.InstrumentType == DerivativeInstrumentType.FUTIDX.ToString() ||
                                     a.InstrumentType == DerivativeInstrumentType.FUTSTK.ToString() ||
                                     a.InstrumentType == DerivativeInstrumentType.OPTIDX.ToString() ||
-                                    a.InstrumentType == DerivativeInstrumentType.OPTSTK.ToString()).Select(b => b))
+                                    a.InstrumentType == DerivativeInstrumentType.OPTSTK.ToString())).Select(b => b))
                             {
                                 // With weekly series unchecked, rows whose ContractType equals
                                 // szMonth are skipped; every segment except commodity applies this

@@ -455,6 +455,11 @@ namespace NetworkCheck
         /// </summary>
         private void process_ErrorDataReceived(object sender, DataReceivedEventArgs e)
         {
+            if (InvokeRequired)
+            {
+                BeginInvoke(new Action(() => process_ErrorDataReceived(sender, e)));
+                return;
+            }
             System.Windows.Forms.Control.CheckForIllegalCrossThreadCalls = false;
 
             richTextBox1.AppendText("Ping Completed." + e.Data + "\n");
@@ -469,6 +474,11 @@ namespace NetworkCheck
         /// </summary>
         private void process_OutputDataReceived(object sender, DataReceivedEventArgs e)
         {
+            if (InvokeRequired)
+            {
+                BeginInvoke(new Action(() => process_OutputDataReceived(sender, e)));
+                return;
+            }
             if (counterping < 25)
             {
                 System.Windows.Forms.Control.CheckForIllegalCrossThreadCalls = false;
@@ -519,6 +529,11 @@ namespace NetworkCheck
         }
         private void processTraceRt_ErrorDataReceived(object sender, DataReceivedEventArgs e)
         {
+            if (InvokeRequired)
+            {
+                BeginInvoke(new Action(() => processTraceRt_ErrorDataReceived(sender, e)));
+                return;
+            }
             System.Windows.Forms.Control.CheckForIllegalCrossThreadCalls = false;
 
             richTextBox1.AppendText("Tracert completed." + e.Data + "\n");
@@ -527,6 +542,11 @@ namespace NetworkCheck
         }
         private void processTraceRt_OutputDataReceived(object sender, DataReceivedEventArgs e)
         {
+            if (InvokeRequired)
+            {
+                BeginInvoke(new Action(() => processTraceRt_OutputDataReceived(sender, e)));
+                return;
+            }
             try
             {
                 // Only a whole line equal to "Trace complete.", ignoring case, starts the port
@@ -562,7 +582,7 @@ namespace NetworkCheck
             try
             {
                 // Connect blocks until it succeeds or fails. The three tests run one after another
-                // on the tracert output thread.
+                // on the form's thread.
                 tcp.Connect(ip, port);
                 if (tcp.Connected)
                 {
@@ -595,7 +615,7 @@ namespace NetworkCheck
                 {
                     File.Delete("NetworkStatus.txt");
                 }
-                File.WriteAllText("NetworkStatus", richTextBox1.Text);
+                File.WriteAllText("NetworkStatus.txt", richTextBox1.Text);
                 richTextBox1.AppendText("File Generated SucessFully" + "\n");
                 MessageBox.Show("File(NetworkStatus) Created SucessFully.");
                 // The exit code tells the launching process whether the report was written: 20 on

@@ -137,11 +137,14 @@ namespace SocketConnection
             //Server에 접속하고 결과를 리턴
             try
             {
-                _connectedIndex++;
+                System.Threading.Interlocked.Increment(ref _connectedIndex);
                 ng.objSocket = server;
                 // The state is registered before BeginConnect, so intIndex is already set when the
                 // connect callback and later receives use it.
-                ng.intIndex = gobjList.Add(ref ng);
+                lock (_listLock)
+                {
+                    ng.intIndex = gobjList.Add(ref ng);
+                }
                 ng.objSocket.BeginConnect(lstrLocalIPAddress, lintPort,
                                                 new AsyncCallback(clientSocket__Connect),
                                                 ng);
@@ -205,7 +208,7 @@ namespace SocketConnection
             {
                 if (server != null)
                 {
-                    _connectedIndex++;
+                    System.Threading.Interlocked.Increment(ref _connectedIndex);
                     workSocket = server.EndAccept(state);
 
                     // Accepting is re-armed right after EndAccept so the next client can connect
@@ -216,7 +219,10 @@ namespace SocketConnection
                     _state.objSocket = workSocket;
                     // The state is put in the list before receiving starts, so intIndex is set
                     // before any receive callback uses it.
-                    _state.intIndex = gobjList.Add(ref _state);
+                    lock (_listLock)
+                    {
+                        _state.intIndex = gobjList.Add(ref _state);
+                    }
 
                     //서버는 계속 대기
                     workSocket.BeginReceive(_state.bBuffer, 0, _state.bBufferSize, SocketFlags.None,
@@ -234,7 +240,7 @@ namespace SocketConnection
                 return;
             }
 
-            if (SocketListen != null)
+            if (SocketListen != null && _state.objSocket != null)
             {
                 SocketListen(_state);
             }
@@ -358,7 +364,7 @@ namespace SocketConnection
                 {
                     clsList.objSocket.Shutdown(SocketShutdown.Both);
                     clsList.objSocket.Close();
-                    _connectedIndex--;
+                    System.Threading.Interlocked.Decrement(ref _connectedIndex);
                     gobjList.Remove(clsList.intIndex);
 
                     if (SocketDisconnect != null)
@@ -392,7 +398,7 @@ namespace SocketConnection
                             clsgState clsItem = gobjList.Item(lintItemindex);
                             gobjList.Item(lintItemindex).objSocket.Shutdown(SocketShutdown.Both);
                             gobjList.Item(lintItemindex).objSocket.Close();
-                            _connectedIndex--;
+                            System.Threading.Interlocked.Decrement(ref _connectedIndex);
                             // The index is read from the entry before the slot is emptied. Item
                             // would return null afterwards.
                             gobjList.Remove(gobjList.Item(lintItemindex).intIndex);
@@ -438,12 +444,19 @@ namespace SocketConnection
 
             try
             {
+                state.objSocket.EndConnect(ar);
                 //Event 받기 시작 
                 state.objSocket.BeginReceive(state.bBuffer, 0, state.bBufferSize, SocketFlags.None,
                     new AsyncCallback(server__Receive), state);
             }
             catch (Exception e)
             {
+                if (!state.objSocket.Connected && gobjList.Item(state.intIndex) == state)
+                {
+                    state.objSocket.Close();
+                    System.Threading.Interlocked.Decrement(ref _connectedIndex);
+                    gobjList.Remove(state.intIndex);
+                }
                 if (SocketError != null)
                 {
                     SocketError(e.Message);
@@ -488,7 +501,7 @@ namespace SocketConnection
                         // raising SocketDisconnect.
                         return;
                     }
-                    _connectedIndex--;
+                    System.Threading.Interlocked.Decrement(ref _connectedIndex);
                     gobjList.Remove(state.intIndex);
 
                     if (SocketDisconnect != null)
@@ -502,14 +515,17 @@ namespace SocketConnection
             }
             catch (Exception e)
             {
-                // Cleanup and events happen only if the socket still reports Connected. Otherwise
-                // the failure is dropped without any event.
-                if (state.objSocket.Connected)
+                // Cleanup and events happen only if the state still occupies its slot. Otherwise
+                // the connection was already disconnected and the failure is dropped.
+                if (gobjList.Item(state.intIndex) == state)
                 {
 
-                    state.objSocket.Shutdown(SocketShutdown.Both);
+                    if (state.objSocket.Connected)
+                    {
+                        state.objSocket.Shutdown(SocketShutdown.Both);
+                    }
                     state.objSocket.Close();
-                    _connectedIndex--;
+                    System.Threading.Interlocked.Decrement(ref _connectedIndex);
                     gobjList.Remove(state.intIndex);
                     if (SocketDisconnect != null)
                     {
@@ -591,6 +607,8 @@ namespace SocketConnection
         /// 현재 연결된 (서버/클라이언트) 소켓을 관리하는 오브젝트
         /// </summary>
         private Socket server = null;
+
+        private readonly object _listLock = new object();
     }
     /// <summary>
     /// 바이트 출력 및 소켓 상태를 Living Check

@@ -1,5 +1,6 @@
 using System;
 using System.Collections.Concurrent;
+using System.Net.Sockets;
 using System.Threading;
 using Xunit;
 
@@ -58,6 +59,26 @@ namespace SocketConnection.Tests
             int index = Take(accepted).intIndex;
 
             client.DisconnectSocket();
+
+            Assert.Equal(index, Take(disconnected).intIndex);
+            Assert.Null(listener.gobjList.Item(index));
+            listener.DisconnectSocket();
+        }
+
+        [Fact]
+        public void ClientThatResetsRaisesDisconnectAndFreesItsSlot()
+        {
+            var listener = new ServerSocket();
+            var accepted = new BlockingCollection<clsgState>();
+            var disconnected = new BlockingCollection<clsgState>();
+            listener.SocketListen += state => accepted.Add(state);
+            listener.SocketDisconnect += state => disconnected.Add(state);
+            var client = Connect(listener, 19204, new BlockingCollection<string>());
+            int index = Take(accepted).intIndex;
+
+            // A zero linger makes Close send a reset in place of an orderly close.
+            client.gobjList.Item(0).objSocket.LingerState = new LingerOption(true, 0);
+            client.gobjList.Item(0).objSocket.Close();
 
             Assert.Equal(index, Take(disconnected).intIndex);
             Assert.Null(listener.gobjList.Item(index));

@@ -241,10 +241,10 @@ namespace CommonFrontEnd.ViewModel.Touchline
                             {
                                 // Spread is column 19 minus column 16. It is set only when both values
                                 // are present, are not the M marker and are not zero. For example,
-                                // 101.50 and 100.00 give 1.5, written with the M format string.
+                                // 101.50 and 100.00 give 1.5.
                                 if (mwBroadcastRecordHelper.records[deferred + count].Length > 16 && mwBroadcastRecordHelper.records[deferred + count][Values.Number_Sixteen] != Values.FileType_M && (object)mwBroadcastRecordHelper.records[deferred + count][Values.Number_Sixteen] != null && mwBroadcastRecordHelper.records[deferred + count][Values.Number_Sixteen] != Constants.ValueAsZero
                                     && mwBroadcastRecordHelper.records[deferred + count].Length > 19 && mwBroadcastRecordHelper.records[deferred + count][19] != Values.FileType_M && (object)mwBroadcastRecordHelper.records[deferred + count][19] != null && mwBroadcastRecordHelper.records[deferred + count][19] != Constants.ValueAsZero)
-                                    objTouchLine.Spread0 = (Convert.ToDouble(mwBroadcastRecordHelper.records[deferred + count][19]) - Convert.ToDouble(mwBroadcastRecordHelper.records[deferred + count][Values.Number_Sixteen])).ToString(Values.FileType_M);
+                                    objTouchLine.Spread0 = (Convert.ToDouble(mwBroadcastRecordHelper.records[deferred + count][19]) - Convert.ToDouble(mwBroadcastRecordHelper.records[deferred + count][Values.Number_Sixteen])).ToString();
                             }
                             if (mwBroadcastRecordHelper.records[deferred + count].Length > 39) objTouchLine.InsTypL0 = mwBroadcastRecordHelper.records[deferred + count][Values.Number_Thirtynine];
                             if (mwBroadcastRecordHelper.records[deferred + count].Length > 50) objTouchLine.MulPlrL0 = mwBroadcastRecordHelper.records[deferred + count][50];

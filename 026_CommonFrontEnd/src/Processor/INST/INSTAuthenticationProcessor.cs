@@ -83,8 +83,8 @@ namespace CommonFrontEnd.Processor.INST
         /// </summary>
         public void ProcessLogonRequest(EAuthenticationINSTRequest eAuthenticationINSTRequest)
         {
-            // VersionNo must be numeric, or Convert.ToInt32 throws FormatException.
-            eAuthenticationINSTRequest.VersionNumber = Convert.ToInt32(SIngletonClass.GETInstance.VersionNo);
+            // The leading "V" that AssignTitle gives VersionNo is removed before the conversion.
+            eAuthenticationINSTRequest.VersionNumber = Convert.ToInt32(SIngletonClass.GETInstance.VersionNo?.TrimStart('V'));
             eAuthenticationINSTRequest.LocalTimeStamp = string.Empty;
             eAuthenticationINSTRequest.AppName = string.Empty;
             eAuthenticationINSTRequest.IP1 = string.Empty;

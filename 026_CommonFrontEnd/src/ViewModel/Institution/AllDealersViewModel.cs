@@ -219,7 +219,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                     }
                     MessageBox.Show(ExportMessage + sfd.FileName.ToString(), MsgBoxExport, MessageBoxButton.OK, MessageBoxImage.Information);
                 }
-                catch (IOException ex)
+                catch (Exception ex) when (ex is IOException || ex is UnauthorizedAccessException)
                 {
                     CommonFrontEnd.Common.ExceptionUtility.LogError(ex, -1, MethodBase.GetCurrentMethod().ToString());
                     MessageBox.Show(exportError, Errormsg, MessageBoxButton.OK, MessageBoxImage.Error);

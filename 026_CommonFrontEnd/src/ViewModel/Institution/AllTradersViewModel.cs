@@ -763,7 +763,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                     MessageBox.Show(StringConstants.ExportSaveMessage + dialog.FileName.ToString(), StringConstants.MessageCaption, MessageBoxButton.OK, MessageBoxImage.Information);
                 }
             }
-            catch (IOException ioEx)
+            catch (Exception ioEx) when (ioEx is IOException || ioEx is UnauthorizedAccessException)
             {
                 ExceptionUtility.LogError(ioEx, -1, APIConstants.LoginAccessErrorLogFilePath);
                 MessageBox.Show("Import Order", StringConstants.FileIoError, MessageBoxButton.OK, MessageBoxImage.Error);

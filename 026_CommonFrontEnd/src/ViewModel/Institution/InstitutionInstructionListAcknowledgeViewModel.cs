@@ -919,15 +919,15 @@ namespace CommonFrontEnd.ViewModel.Institution
 					}
 					MessageBox.Show(Message.DataSavedSuccessfully + saveFileDialog.FileName.ToString(), Warning.Warning, MessageBoxButton.OK, MessageBoxImage.Information);
 				}
-				catch (IOException ex)
+				catch (Exception ex) when (ex is IOException || ex is UnauthorizedAccessException)
 				{
 					ExceptionUtility.LogError(ex);
 					MessageBox.Show(Error.profdatasavinginfileerr, Error.Exception, MessageBoxButton.OK, MessageBoxImage.Error);
 				}
 				finally
 				{
-					// The writer is flushed and closed even after a failure. Only IO errors are
-					// caught and reported.
+					// The writer is flushed and closed even after a failure. Only IO and access
+					// errors are caught and reported.
 					if (sw != null)
 					{
 						sw.Flush();

@@ -323,7 +323,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                 // When isMaster is true, the success message is suppressed.
                 if (!isMaster) MessageBox.Show("Export File Created Successfully:" + path.ToString(), Assets.SavedSuccesfull, MessageBoxButton.OK, MessageBoxImage.Asterisk);
             }
-            catch (IOException ex)
+            catch (Exception ex) when (ex is IOException || ex is UnauthorizedAccessException)
             {
                 ExceptionUtility.LogError(ex, -1, ConstantMessages.ConstLogTypeInstitute);
                 MessageBox.Show("File was Opened, May be an old location, Error in Export", "Error", MessageBoxButton.OK, MessageBoxImage.Error);

@@ -199,12 +199,12 @@ namespace CommonFrontEnd.ViewModel.Institution
 
 
 
-            catch (IOException e)
+            catch (Exception e) when (e is IOException || e is UnauthorizedAccessException)
 
             {
 
-                // Only IOException is handled here. Any other exception goes back to the caller,
-                // and SaveInstructionLog catches and shows it.
+                // IO and access errors are handled here. Any other exception goes back to the
+                // caller, and SaveInstructionLog catches and shows it.
                 ExceptionUtility.LogError(e, -1,CommonConstants.Emptystring);
 
                 MessageBox.Show(CommonConstants.CheckIOException, CommonFrontEnd.Common.ConstantMessages.SmartOMS, MessageBoxButton.OK, MessageBoxImage.Error);

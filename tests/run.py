@@ -6,7 +6,10 @@ collection has finished and the runner stays quiet, it is stopped. A test that s
 reports (a crash) counts as failed. Mono's native graphics library can abort the runner now and then
 (a native crash report in its output, no exit): the runner is then stopped and the assembly run again
 (three runs at most). Each run starts with the runner's folder (the tests' start-up folder, where the
-programs write their files) as the package left it. Prints "N passed, N failed"; exits 1 on any failure."""
+programs write their files) as the package left it, and with a folder of its own as its home and
+temporary folder (HOME, TMPDIR): the file dialogs that tests answer open there, as Mono's file dialog
+keeps its last folder in the home, and that dialog can deadlock when Open is pressed while it still
+draws thumbnails of images in its folder. Prints "N passed, N failed"; exits 1 on any failure."""
 import glob, json, os, shutil, subprocess, sys, tempfile, time
 
 RUNNER = glob.glob(os.path.expanduser('~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe'))[0]
@@ -23,8 +26,9 @@ for dll in sorted(glob.glob('tests/*.Tests/bin/Debug/net48/*.Tests.dll')):
             if not os.path.basename(left).startswith('xunit.'):
                 shutil.rmtree(left) if os.path.isdir(left) else os.remove(left)
         out = open(os.path.join(tempfile.gettempdir(), 'xunit-%s-%d.json' % (name, os.getpid())), 'w+')
+        tmp = tempfile.mkdtemp()
         p = subprocess.Popen(['mono', RUNNER, dll, '-noshadow', '-nologo', '-parallel', 'none', '-json'],
-                             stdout=out, stderr=subprocess.STDOUT)
+                             stdout=out, stderr=subprocess.STDOUT, env=dict(os.environ, HOME=tmp, TMPDIR=tmp))
         start = last = time.time(); size = 0; crashed = False
         while p.poll() is None:
             time.sleep(1)
@@ -38,6 +42,7 @@ for dll in sorted(glob.glob('tests/*.Tests/bin/Debug/net48/*.Tests.dll')):
             if ((done or crashed) and now - last > 15) or now - start > 900:
                 p.kill()
         p.wait()
+        shutil.rmtree(tmp, ignore_errors=True)
         if not crashed:
             break
         print('  the runner crashed in native code; running the assembly again', flush=True)

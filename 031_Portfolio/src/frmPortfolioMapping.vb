@@ -42,7 +42,7 @@ Public Class frmPortfolioMapping
             lstTransactions.SetMessage(ArbitrageTransaction.List(CStr(lobjPortfolio.ID)))
             Dim lobjDetails As RecordSplitter.RecordHelper = ArbitragePortfolioDetails.ListPortfolioDetails(CStr(lobjPortfolio.ID))
             Dim lobjTokens As New List(Of String)
-            For lintRow As Integer = 5 To lobjDetails.records.Length - 1
+            For lintRow As Integer = Global.Constants.General.ROW_DATA_START To lobjDetails.records.Length - 1
                 lobjTokens.Add(lobjDetails.getField(lintRow, TOKEN_FIELD))
             Next
             lstPrices.SetMessage(ArbitrageTransaction.GetListOfCashAndFuturePrice(String.Join(",", lobjTokens)))

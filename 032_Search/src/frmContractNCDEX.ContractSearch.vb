@@ -31,7 +31,7 @@ Partial Public Class frmContractNCDEX
         SIZE
     End Enum
 
-    Private Sub PathIndependentPanels_Load(ByVal e As Object, ByVal m As System.EventArgs) Handles MyBase.Load, Me.KeyDown
+    Private Sub frmContractNCDEX_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load, Me.KeyDown
 
 
         objGetDataForStocks = GetDataForStocks.GetInstance
@@ -227,7 +227,7 @@ Partial Public Class frmContractNCDEX
     End Sub
 
 
-    Private Sub BtnFetchRecords_Click(ByVal e As System.Object, ByVal m As System.EventArgs) Handles btnFetchRecords.Click
+    Private Sub BtnFetchRecords_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFetchRecords.Click
 
 
         Try

@@ -94,7 +94,7 @@ Partial Public Class frmSearchContracts
 
 #Region "Control Procedures & Functions..."
 
-    Private Sub cmbExpiryDate_GotFocus(ByVal e As Object, ByVal m As System.EventArgs)
+    Private Sub cmbExpiryDate_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
 
         ' Every lookup below needs non-empty, numeric, positive exchange and market ids; otherwise
         ' the symbol list keeps its binding and only the text is cleared.
@@ -144,7 +144,7 @@ Partial Public Class frmSearchContracts
 
     End Sub
 
-    Private Sub cmbSeries_GotFocus(ByVal e As Object, ByVal m As System.EventArgs)
+    Private Sub cmbSeries_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
 
         If (CType(cobInstrumentName, ComboBox).Text.Trim().Length = 0) Then
 
@@ -184,18 +184,18 @@ Partial Public Class frmSearchContracts
 
     End Sub
 
-    Private Sub cmbSymbol_KeyUp(ByVal e As Object, ByVal m As System.Windows.Forms.KeyEventArgs)
+    Private Sub cmbSymbol_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
 
         If CType(cobInstrumentName, ComboBox).Text.Trim = NULLSTR Then
 
             ' The handler ignores its arguments, so Nothing is passed for the event data.
-            cmbSeries_GotFocus(e, Nothing)
+            cmbSeries_GotFocus(sender, Nothing)
 
         End If
 
     End Sub
 
-    Private Sub cmbSeries_LostFocus(ByVal e As Object, ByVal m As System.EventArgs)
+    Private Sub cmbSeries_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
 
         If CType(cobSymbol, ComboBox).Text.Trim.Length > 0 Then
 
@@ -208,7 +208,7 @@ Partial Public Class frmSearchContracts
     ''' <summary>
     ''' This function cjecks on change of expiry date and series combo box values and based on the market segment loads the expiry date combo box with values
     ''' </summary>
-    Private Sub cmbExpiryDate_LostFocus(ByVal e As Object, ByVal m As System.EventArgs)
+    Private Sub cmbExpiryDate_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
 
         If (CType(cobSymbol, ComboBox).Text.Trim.Length = 0) Then
 
@@ -379,10 +379,10 @@ Partial Public Class frmSearchContracts
 
     End Sub
 
-    Private Sub btnCancel_KeyDown(ByVal e As Object, ByVal m As System.Windows.Forms.KeyEventArgs)
+    Private Sub btnCancel_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
 
         ' Enter on Cancel behaves as OK while a result row is selected.
-        If m.KeyValue = Keys.Enter OrElse m.KeyData = Keys.Enter Then
+        If e.KeyValue = Keys.Enter OrElse e.KeyData = Keys.Enter Then
 
             If lvwSearchResult.SelectedItems.Count > 0 Then
 
@@ -394,7 +394,7 @@ Partial Public Class frmSearchContracts
 
     End Sub
 
-    Private Sub btnCancel_Enter(ByVal e As Object, ByVal m As System.EventArgs)
+    Private Sub btnCancel_Enter(ByVal sender As Object, ByVal e As System.EventArgs)
 
         ' Cancel becomes the accept button when focused; the reserve-active search sets it back to
         ' OK when results are found.
@@ -514,7 +514,7 @@ Partial Public Class frmSearchContracts
 
     End Sub
 
-    Private Sub cmbSeries_Cache_KeyPress(ByVal e As Object, ByVal m As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub cmbSeries_Cache_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
 
         ' Typing in the series clears the dependent symbol and instrument name.
         cobSymbol.Text = NULLSTR
@@ -616,7 +616,7 @@ Partial Public Class frmSearchContracts
         End Try
     End Sub
 
-    Private Sub btnReserveActive_Click(ByVal e As Object, ByVal m As System.EventArgs)
+    Private Sub btnReserveActive_Click(ByVal sender As Object, ByVal e As System.EventArgs)
 
         If cobExchange.SelectedIndex < 0 Then
 

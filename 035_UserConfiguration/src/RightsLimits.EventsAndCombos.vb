@@ -57,11 +57,11 @@ Partial Public Class RightsLimits
     ''' again, unhooks this handler and drops the form reference, so every search attaches
     ''' afresh.
     ''' </summary>
-    Private Sub Interface_ClosedEvent_Click(ByVal e As Object, ByVal o As Search.ISearchEventArgs)
+    Private Sub Interface_ClosedEvent_Click(ByVal sender As Object, ByVal e As Search.ISearchEventArgs)
         Try
-            If Not o Is Nothing Then
-                If o.Script IsNot Nothing Then
-                    Dim objScripts As ScriptCollection = o.Script
+            If Not e Is Nothing Then
+                If e.Script IsNot Nothing Then
+                    Dim objScripts As ScriptCollection = e.Script
                     If objScripts.Count > 0 Then
                         Dim objScript As IScript = objScripts.Item(0)
                         If objScript.MarketId >= MKT_DERIVATIVE_VALUE AndAlso Not objScript.MarketId = MKT_EGR_VALUE Then
@@ -106,8 +106,8 @@ Partial Public Class RightsLimits
             m_Parent.Cursor = Cursors.Default
             MyMessage.Show(objException.Message, EMPTY, Me.Text, CustomDialogIcons.Error)
         Finally
-            If Not e Is Nothing Then
-                e.Close()
+            If Not sender Is Nothing Then
+                sender.Close()
             End If
             If Not m_Parent Is Nothing Then
                 m_Parent.Visible = True
@@ -122,7 +122,7 @@ Partial Public Class RightsLimits
     ''' A disposed form cannot be shown again, so a new search form is created. The parent stays
     ''' hidden until the selection handler shows it again.
     ''' </summary>
-    Private Sub Interface_ClosedEvent(ByVal e As Object, ByVal o As EventArgs)
+    Private Sub Interface_ClosedEvent(ByVal sender As Object, ByVal e As EventArgs)
         If m_UserSearch.IsDisposed Then
             m_UserSearch = New Search.frmUserSearch
         End If
@@ -137,10 +137,10 @@ Partial Public Class RightsLimits
     ''' the first user, and any further selections are ignored. mblnWrite is set only while the
     ''' three fields are written, so the TextChanged handlers do not clear each other's values.
     ''' </summary>
-    Private Sub Interface_ClosedEvent(ByVal e As Object, ByVal o As Search.UserSearchEventArgs)
-        If Not o Is Nothing Then
-            If Not o.Users Is Nothing Then
-                Dim objUsers As Collection = o.Users
+    Private Sub Interface_ClosedEvent(ByVal sender As Object, ByVal e As Search.UserSearchEventArgs)
+        If Not e Is Nothing Then
+            If Not e.Users Is Nothing Then
+                Dim objUsers As Collection = e.Users
                 If objUsers.Count > 0 Then
                     Dim objUser As Search.SearchedUser
 
@@ -153,8 +153,8 @@ Partial Public Class RightsLimits
                 End If
             End If
         End If
-        If Not e Is Nothing Then
-            e.Close()
+        If Not sender Is Nothing Then
+            sender.Close()
         End If
         If Not m_Parent Is Nothing Then
             m_Parent.Visible = True
@@ -165,7 +165,7 @@ Partial Public Class RightsLimits
     ''' Unlike the user search, the profile search is shown modeless, and as an MDI child when
     ''' this control sits in one.
     ''' </summary>
-    Private Sub Interface_ProfileClosedEvent(ByVal e As Object, ByVal o As EventArgs)
+    Private Sub Interface_ProfileClosedEvent(ByVal sender As Object, ByVal e As EventArgs)
         m_ProfileSearch.MultiSelect = False
         m_ProfileSearch.Clear()
         If mblnIsMdiChild Then
@@ -175,10 +175,10 @@ Partial Public Class RightsLimits
         m_ProfileSearch.Show()
     End Sub
 
-    Private Sub Interface_ClosedEvent(ByVal e As Object, ByVal o As Search.ProfileSearchEventArgs)
-        If Not o Is Nothing Then
-            If Not o.Profiles Is Nothing Then
-                Dim objProfiles As Collection = o.Profiles
+    Private Sub Interface_ClosedEvent(ByVal sender As Object, ByVal e As Search.ProfileSearchEventArgs)
+        If Not e Is Nothing Then
+            If Not e.Profiles Is Nothing Then
+                Dim objProfiles As Collection = e.Profiles
                 If objProfiles.Count > 0 Then
                     Dim objProfile As Search.SearchedProfile
 
@@ -190,8 +190,8 @@ Partial Public Class RightsLimits
                 End If
             End If
         End If
-        If Not e Is Nothing Then
-            e.Close()
+        If Not sender Is Nothing Then
+            sender.Close()
         End If
         If Not m_Parent Is Nothing Then
             m_Parent.Visible = True

@@ -203,20 +203,20 @@ Partial Public Class InheritedVirtualListfast
     ''' produced by VB conversion under the current culture. Any other type keeps the text
     ''' unchanged.
     ''' </summary>
-    Private Function GetValueForType(ByVal e As String, ByVal m As String) As Object
+    Private Function GetValueForType(ByVal pstrColumnName As String, ByVal pstrValue As String) As Object
 
         Dim lstrDataType As String
         Dim lobjFinalResult As Object
-        lstrDataType = GetDataTypeAsString(e)
+        lstrDataType = GetDataTypeAsString(pstrColumnName)
         If lstrDataType.Trim = Me.MType.NumericType.IntValue Then
             ' Fractional text is rounded, not truncated. For example, "12.7" becomes 13.
-            lobjFinalResult = CType(m, Long)
+            lobjFinalResult = CType(pstrValue, Long)
         ElseIf lstrDataType.Trim = Me.MType.NumericType.DateType Then
-            lobjFinalResult = CType(m, Date)
+            lobjFinalResult = CType(pstrValue, Date)
         ElseIf lstrDataType.Trim = Me.MType.NumericType.DoubleType Then
-            lobjFinalResult = CType(m, Double)
+            lobjFinalResult = CType(pstrValue, Double)
         Else
-            lobjFinalResult = m
+            lobjFinalResult = pstrValue
         End If
         Return lobjFinalResult
     End Function

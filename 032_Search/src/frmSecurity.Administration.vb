@@ -41,113 +41,113 @@ Partial Public Class frmSecurity
     ''' RECORD_HEADER_PREFIX, then each name followed by "|", then "|", then one "|" per name. With
     ''' two text boxes named txtA and txtB it is the prefix followed by "A|B||||".
     ''' </summary>
-    Private Shared Function PopulateRecord(ByRef e As Control.ControlCollection) As String
+    Private Shared Function PopulateRecord(ByRef pobjControls As Control.ControlCollection) As String
         Dim ControlsWithValues As String = strEmpty()
         Dim ControlIdentifiers As String = strEmpty()
-        Dim EnumTypes As IEnumerator = Nothing
+        Dim lobjEnumerator As IEnumerator = Nothing
 
         Try
-            EnumTypes = e.GetEnumerator
-            While EnumTypes.MoveNext()
-                Dim typ As Control = CType(EnumTypes.Current, Control)
-                If typ.GetType.ToString = TYPE_TEXT_BOX _
-                    Or typ.GetType.ToString = TYPE_DATE_TIME_PICKER _
-                    Or typ.GetType.ToString = TYPE_GROUP_BOX _
-                    Or typ.GetType.ToString = TYPE_COMBO_BOX Then
+            lobjEnumerator = pobjControls.GetEnumerator
+            While lobjEnumerator.MoveNext()
+                Dim lobjControl As Control = CType(lobjEnumerator.Current, Control)
+                If lobjControl.GetType.ToString = TYPE_TEXT_BOX _
+                    Or lobjControl.GetType.ToString = TYPE_DATE_TIME_PICKER _
+                    Or lobjControl.GetType.ToString = TYPE_GROUP_BOX _
+                    Or lobjControl.GetType.ToString = TYPE_COMBO_BOX Then
                     ' Substring(3) assumes every matching control name is at least three
                     ' characters long, or it throws.
-                    ControlsWithValues = ControlsWithValues & CType(typ.Name.ToString, String).Substring(3) & "|"
+                    ControlsWithValues = ControlsWithValues & CType(lobjControl.Name.ToString, String).Substring(3) & "|"
                     ControlIdentifiers &= "|"
                 End If
             End While
         Finally
             ' Disposes the enumerator when it supports it, as For Each would.
-            If TypeOf EnumTypes Is IDisposable Then
-                CType(EnumTypes, IDisposable).Dispose()
+            If TypeOf lobjEnumerator Is IDisposable Then
+                CType(lobjEnumerator, IDisposable).Dispose()
             End If
         End Try
         Return RECORD_HEADER_PREFIX & ControlsWithValues & "|" & ControlIdentifiers
     End Function
 
     ''' <summary>
-    ''' Writes this collection's text box, date picker and check box values into row r of m, matched
-    ''' by name against column-name row c. Group boxes are not entered, so nested controls are
+    ''' Writes this collection's text box, date picker and check box values into row pintRow of pobjRecord, matched
+    ''' by name against column-name row pintColumnNameRow. Group boxes are not entered, so nested controls are
     ''' skipped.
     ''' </summary>
-    Private Shared Sub PopulateRecordHelper(ByRef e As Control.ControlCollection, ByRef m As RecordHelper, ByVal r As Integer, ByVal c As Integer)
-        Dim Entities As IEnumerator = Nothing
+    Private Shared Sub PopulateRecordHelper(ByRef pobjControls As Control.ControlCollection, ByRef pobjRecord As RecordHelper, ByVal pintRow As Integer, ByVal pintColumnNameRow As Integer)
+        Dim lobjEnumerator As IEnumerator = Nothing
         Try
-            Entities = e.GetEnumerator
+            lobjEnumerator = pobjControls.GetEnumerator
 
-            While Entities.MoveNext()
+            While lobjEnumerator.MoveNext()
 
-                Dim airline As Control
+                Dim lobjControl As Control
 
-                airline = CType(Entities.Current, Control)
+                lobjControl = CType(lobjEnumerator.Current, Control)
 
-                If airline.GetType.ToString = TYPE_TEXT_BOX Then
+                If lobjControl.GetType.ToString = TYPE_TEXT_BOX Then
 
                     ' Text is trimmed before storing, so whitespace-only input is stored as empty.
-                    m.setFieldByName(r, CType(airline.Name.ToString, String).Substring(3), airline.Text.Trim, c)
+                    pobjRecord.setFieldByName(pintRow, CType(lobjControl.Name.ToString, String).Substring(3), lobjControl.Text.Trim, pintColumnNameRow)
 
                 End If
 
-                If airline.GetType.ToString = TYPE_DATE_TIME_PICKER Then
+                If lobjControl.GetType.ToString = TYPE_DATE_TIME_PICKER Then
 
-                    m.setFieldByName(r, CType(airline.Name.ToString, String).Substring(3), Format(CType(airline, DateTimePicker).Value, CUSTOM_DATE_FORMAT), c)
+                    pobjRecord.setFieldByName(pintRow, CType(lobjControl.Name.ToString, String).Substring(3), Format(CType(lobjControl, DateTimePicker).Value, CUSTOM_DATE_FORMAT), pintColumnNameRow)
 
                 End If
 
-                If airline.GetType.ToString = TYPE_CHECK_BOX Then
+                If lobjControl.GetType.ToString = TYPE_CHECK_BOX Then
 
-                    If CType(airline, CheckBox).Checked Then
-                        m.setFieldByName(r, CType(airline.Name.ToString, String).Substring(3), CHECK_BOX_ON, c)
+                    If CType(lobjControl, CheckBox).Checked Then
+                        pobjRecord.setFieldByName(pintRow, CType(lobjControl.Name.ToString, String).Substring(3), CHECK_BOX_ON, pintColumnNameRow)
                     Else
-                        m.setFieldByName(r, CType(airline.Name.ToString, String).Substring(3), CHECK_BOX_OFF, c)
+                        pobjRecord.setFieldByName(pintRow, CType(lobjControl.Name.ToString, String).Substring(3), CHECK_BOX_OFF, pintColumnNameRow)
                     End If
                 End If
 
             End While
         Finally
-            If TypeOf Entities Is IDisposable Then
-                CType(Entities, IDisposable).Dispose()
+            If TypeOf lobjEnumerator Is IDisposable Then
+                CType(lobjEnumerator, IDisposable).Dispose()
             End If
         End Try
     End Sub
 
     ''' <summary>
-    ''' Fills controls from data row m of m_objData, looking up names in column-name row o. The rows
+    ''' Fills controls from data row pintDataRow of m_objData, looking up names in column-name row pintColumnNameRow. The rows
     ''' used are 3 and 2 for general data, 5 and 4 for NSE, and 7 and 6 for ZALVITRO.
     ''' </summary>
-    Private Sub PopulateForm(ByRef e As Control.ControlCollection, ByVal m As Integer, ByVal o As Integer)
-        Dim Components As IEnumerator = Nothing
+    Private Sub PopulateForm(ByRef pobjControls As Control.ControlCollection, ByVal pintDataRow As Integer, ByVal pintColumnNameRow As Integer)
+        Dim lobjEnumerator As IEnumerator = Nothing
 
         Try
-            Components = e.GetEnumerator
+            lobjEnumerator = pobjControls.GetEnumerator
 
-            While Components.MoveNext()
+            While lobjEnumerator.MoveNext()
 
-                Dim company As Control
+                Dim lobjControl As Control
 
-                company = CType(Components.Current, Control)
+                lobjControl = CType(lobjEnumerator.Current, Control)
 
-                If company.GetType.ToString = TYPE_TEXT_BOX Then
+                If lobjControl.GetType.ToString = TYPE_TEXT_BOX Then
                     ' The two header text boxes are left alone here, so loaded data never
                     ' overwrites them.
-                    If (company.Name <> SECURITY_ADMIN_TEXT_BOX_ID_NAME AndAlso company.Name <> SECURITY_ADMIN_TEXT_BOX_NAME_NAME) Then
-                        company.Text = m_objData.getFieldByName(m, company.Name.Substring(3), o)
+                    If (lobjControl.Name <> SECURITY_ADMIN_TEXT_BOX_ID_NAME AndAlso lobjControl.Name <> SECURITY_ADMIN_TEXT_BOX_NAME_NAME) Then
+                        lobjControl.Text = m_objData.getFieldByName(pintDataRow, lobjControl.Name.Substring(3), pintColumnNameRow)
                     End If
                 End If
-                If company.GetType.ToString = TYPE_DATE_TIME_PICKER Then
-                    Common.SetDateTimePickerValue(company, m_objData.getFieldByName(m, company.Name.Substring(3), o))
+                If lobjControl.GetType.ToString = TYPE_DATE_TIME_PICKER Then
+                    Common.SetDateTimePickerValue(lobjControl, m_objData.getFieldByName(pintDataRow, lobjControl.Name.Substring(3), pintColumnNameRow))
                 End If
-                If company.GetType.ToString = TYPE_CHECK_BOX Then
-                    Common.SetCheckBoxValue(company, m_objData.getFieldByName(m, company.Name.Substring(3), o))
+                If lobjControl.GetType.ToString = TYPE_CHECK_BOX Then
+                    Common.SetCheckBoxValue(lobjControl, m_objData.getFieldByName(pintDataRow, lobjControl.Name.Substring(3), pintColumnNameRow))
                 End If
             End While
         Finally
-            If TypeOf Components Is IDisposable Then
-                CType(Components, IDisposable).Dispose()
+            If TypeOf lobjEnumerator Is IDisposable Then
+                CType(lobjEnumerator, IDisposable).Dispose()
             End If
         End Try
     End Sub
@@ -155,17 +155,17 @@ Partial Public Class frmSecurity
     ''' <summary>
     ''' Clears text, unchecks check boxes and resets date pickers, recursing into group boxes.
     ''' </summary>
-    Private Sub ResetFields(ByRef e As Control.ControlCollection)
-        Dim FieldNames As IEnumerator = Nothing
+    Private Sub ResetFields(ByRef pobjControls As Control.ControlCollection)
+        Dim lobjEnumerator As IEnumerator = Nothing
         Try
-            FieldNames = e.GetEnumerator
+            lobjEnumerator = pobjControls.GetEnumerator
 
-            While FieldNames.MoveNext()
+            While lobjEnumerator.MoveNext()
 
-                Dim info As Control
-                info = CType(FieldNames.Current, Control)
-                If info.GetType.ToString = TYPE_TEXT_BOX Then
-                    info.Text = strEmpty()
+                Dim lobjControl As Control
+                lobjControl = CType(lobjEnumerator.Current, Control)
+                If lobjControl.GetType.ToString = TYPE_TEXT_BOX Then
+                    lobjControl.Text = strEmpty()
                 End If
 
                 ' The header boxes are cleared inside the loop, so an empty collection leaves them
@@ -173,26 +173,26 @@ Partial Public Class frmSecurity
                 CType(txtSecurityHeaderId, TextBox).Text = strEmpty()
 
                 CType(txtSecurityHeaderName, TextBox).Text = strEmpty()
-                If info.GetType.ToString = TYPE_DATE_TIME_PICKER Then
+                If lobjControl.GetType.ToString = TYPE_DATE_TIME_PICKER Then
 
                     ' A picker that shows a check box is unchecked instead of having its date
                     ' changed. Other pickers get the current time.
-                    If CType(info, DateTimePicker).ShowCheckBox Then
-                        CType(info, DateTimePicker).Checked = False
+                    If CType(lobjControl, DateTimePicker).ShowCheckBox Then
+                        CType(lobjControl, DateTimePicker).Checked = False
                     Else
-                        CType(info, DateTimePicker).Value = Now
+                        CType(lobjControl, DateTimePicker).Value = Now
                     End If
                 End If
-                If info.GetType.ToString = TYPE_CHECK_BOX Then
-                    CType(info, CheckBox).Checked = False
+                If lobjControl.GetType.ToString = TYPE_CHECK_BOX Then
+                    CType(lobjControl, CheckBox).Checked = False
                 End If
-                If info.GetType.ToString = TYPE_GROUP_BOX Then
-                    ResetFields(info.Controls)
+                If lobjControl.GetType.ToString = TYPE_GROUP_BOX Then
+                    ResetFields(lobjControl.Controls)
                 End If
             End While
         Finally
-            If TypeOf FieldNames Is IDisposable Then
-                CType(FieldNames, IDisposable).Dispose()
+            If TypeOf lobjEnumerator Is IDisposable Then
+                CType(lobjEnumerator, IDisposable).Dispose()
             End If
 
         End Try
@@ -201,16 +201,16 @@ Partial Public Class frmSecurity
 
     Private Sub ResetFormFields()
 
-        Dim ControlInfo As Control.ControlCollection
+        Dim lobjControls As Control.ControlCollection
 
-        ControlInfo = grpSecurityGeneralControls.Controls
-        ResetFields(ControlInfo)
+        lobjControls = grpSecurityGeneralControls.Controls
+        ResetFields(lobjControls)
 
-        ControlInfo = tbpSecurityNSE.Controls
-        ResetFields(ControlInfo)
+        lobjControls = tbpSecurityNSE.Controls
+        ResetFields(lobjControls)
 
-        ControlInfo = tbpSecurityZALVITRO.Controls
-        ResetFields(ControlInfo)
+        lobjControls = tbpSecurityZALVITRO.Controls
+        ResetFields(lobjControls)
 
     End Sub
 
@@ -308,11 +308,11 @@ Partial Public Class frmSecurity
                 ' After loading, every field is disabled so the record is read-only until Edit is
                 ' used.
                 components = grpSecurityGeneralControls.Controls
-                ResetFields(components, False)
+                SetFieldsEnabled(components, False)
                 components = tbpSecurityNSE.Controls
-                ResetFields(components, False)
+                SetFieldsEnabled(components, False)
                 components = tbpSecurityZALVITRO.Controls
-                ResetFields(components, False)
+                SetFieldsEnabled(components, False)
 
                 btnSecuritySearch.Visible = False
                 btnSecurityDelete.Visible = False
@@ -327,10 +327,10 @@ Partial Public Class frmSecurity
         End Try
 
     End Sub
-    Private Sub EnableComponents(ByVal e As Boolean)
-        Me.btnSecurityDelete.Enabled = e
-        Me.btnSecurityReset.Enabled = e
-        Me.btnSecurityCancel.Enabled = e
+    Private Sub EnableComponents(ByVal pblnEnabled As Boolean)
+        Me.btnSecurityDelete.Enabled = pblnEnabled
+        Me.btnSecurityReset.Enabled = pblnEnabled
+        Me.btnSecurityCancel.Enabled = pblnEnabled
 
     End Sub
 
@@ -339,26 +339,26 @@ Partial Public Class frmSecurity
     ''' Sets Enabled on matching controls without recursing. A disabled group box disables its
     ''' children anyway.
     ''' </summary>
-    Private Shared Sub ResetFields(ByRef e As Control.ControlCollection, ByVal m As Boolean)
-        Dim EnumTypes As IEnumerator = Nothing
+    Private Shared Sub SetFieldsEnabled(ByRef pobjControls As Control.ControlCollection, ByVal pblnEnabled As Boolean)
+        Dim lobjEnumerator As IEnumerator = Nothing
 
         Try
-            EnumTypes = e.GetEnumerator
+            lobjEnumerator = pobjControls.GetEnumerator
 
-            While EnumTypes.MoveNext()
-                Dim typ As Control = CType(EnumTypes.Current, Control)
-                If typ.GetType.ToString = TYPE_TEXT_BOX _
-                    Or typ.GetType.ToString = TYPE_DATE_TIME_PICKER _
-                    Or typ.GetType.ToString = TYPE_COMBO_BOX _
-                    Or typ.GetType.ToString = TYPE_GROUP_BOX _
-                     Or typ.GetType.ToString = TYPE_CHECK_BOX Then
-                    typ.Enabled = m
+            While lobjEnumerator.MoveNext()
+                Dim lobjControl As Control = CType(lobjEnumerator.Current, Control)
+                If lobjControl.GetType.ToString = TYPE_TEXT_BOX _
+                    Or lobjControl.GetType.ToString = TYPE_DATE_TIME_PICKER _
+                    Or lobjControl.GetType.ToString = TYPE_COMBO_BOX _
+                    Or lobjControl.GetType.ToString = TYPE_GROUP_BOX _
+                     Or lobjControl.GetType.ToString = TYPE_CHECK_BOX Then
+                    lobjControl.Enabled = pblnEnabled
                 End If
 
             End While
         Finally
-            If TypeOf EnumTypes Is IDisposable Then
-                CType(EnumTypes, IDisposable).Dispose()
+            If TypeOf lobjEnumerator Is IDisposable Then
+                CType(lobjEnumerator, IDisposable).Dispose()
             End If
         End Try
     End Sub
@@ -439,7 +439,7 @@ Partial Public Class frmSecurity
 
 
         Dim ControlInfo As Control.ControlCollection = grpSecurityGeneralControls.Controls
-        ResetFields(ControlInfo, False)
+        SetFieldsEnabled(ControlInfo, False)
 
         EnableComponents(False)
         tbpSecurityNSE.Enabled = False
@@ -557,7 +557,7 @@ Partial Public Class frmSecurity
                     bIsEdit = False
                     ' After a successful save the general fields go back to read-only.
                     Parameters = grpSecurityGeneralControls.Controls
-                    ResetFields(Parameters, False)
+                    SetFieldsEnabled(Parameters, False)
                 End If
 
             End If
@@ -579,7 +579,7 @@ Partial Public Class frmSecurity
             Dim Parameters As Control.ControlCollection
 
             Parameters = grpSecurityGeneralControls.Controls
-            ResetFields(Parameters, True)
+            SetFieldsEnabled(Parameters, True)
 
             Me.btnSecuritySearch.Enabled = False
             Me.btnSecurityDelete.Enabled = False
@@ -614,7 +614,7 @@ Partial Public Class frmSecurity
             Dim TabControles As Control.ControlCollection
 
             TabControles = grpSecurityGeneralControls.Controls
-            ResetFields(TabControles, True)
+            SetFieldsEnabled(TabControles, True)
 
             Me.btnSecuritySave.Enabled = True
             bIsEdit = True
@@ -644,7 +644,7 @@ Partial Public Class frmSecurity
 
             Me.btnSecurityEdit.Enabled = True
             Parameters = grpSecurityGeneralControls.Controls
-            ResetFields(Parameters, False)
+            SetFieldsEnabled(Parameters, False)
             Me.btnSecuritySave.Enabled = False
 
             Parameters = grpSecurityGeneralControls.Controls
@@ -666,7 +666,7 @@ Partial Public Class frmSecurity
                     Me.btnSecurityEdit.Enabled = True
 
                     Parameters = grpSecurityGeneralControls.Controls
-                    ResetFields(Parameters, False)
+                    SetFieldsEnabled(Parameters, False)
                     Me.btnSecuritySave.Enabled = False
 
                 End If
@@ -776,7 +776,7 @@ Partial Public Class frmSecurity
 
             Dim Components As Control.ControlCollection
             Components = tbpSecurityZALVITRO.Controls
-            ResetFields(Components, True)
+            SetFieldsEnabled(Components, True)
         Else
             tbpSecurityZALVITRO.BringToFront()
             grpSecurityFeaturewiseTabControl.SelectedTab = tbpSecurityZALVITRO

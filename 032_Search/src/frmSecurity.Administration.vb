@@ -275,15 +275,15 @@ Partial Public Class frmSecurity
     End Sub
 
     Private Sub PopulateFormWithSecurityDetail(ByVal response As String)
-        Dim components As Control.ControlCollection
+        Dim lobjControls As Control.ControlCollection
         Try
             m_objData = New RecordHelper(response)
 
             ' Field 0 of row 0 holds the status flag, and field 1 holds the message when it is not
             ' SUCCESS_FLAG.
             If (m_objData.getField(0, 0) = SUCCESS_FLAG) Then
-                components = grpSecurityGeneralControls.Controls
-                PopulateForm(components, 3, 2)
+                lobjControls = grpSecurityGeneralControls.Controls
+                PopulateForm(lobjControls, 3, 2)
 
                 ' Integer.Parse throws on an empty or non-numeric permission field. The catch
                 ' below then logs it, and the rest of the form stays unfilled.
@@ -292,12 +292,12 @@ Partial Public Class frmSecurity
                 ' Exchange tabs are filled only for exchanges that IsValidExchange accepts,
                 ' matching the tabs kept in SecurityAdmin.
                 If m_UtilityEMS.IsValidExchange(EX_NSE_VALUE) Then
-                    components = tbpSecurityNSE.Controls
-                    PopulateForm(components, 5, 4)
+                    lobjControls = tbpSecurityNSE.Controls
+                    PopulateForm(lobjControls, 5, 4)
                 End If
                 If m_UtilityEMS.IsValidExchange(EX_ZALVITRO_VALUE) Then
-                    components = tbpSecurityZALVITRO.Controls
-                    PopulateForm(components, 7, 6)
+                    lobjControls = tbpSecurityZALVITRO.Controls
+                    PopulateForm(lobjControls, 7, 6)
                 End If
 
                 tbpSecurityNSE.Enabled = True
@@ -307,12 +307,12 @@ Partial Public Class frmSecurity
 
                 ' After loading, every field is disabled so the record is read-only until Edit is
                 ' used.
-                components = grpSecurityGeneralControls.Controls
-                SetFieldsEnabled(components, False)
-                components = tbpSecurityNSE.Controls
-                SetFieldsEnabled(components, False)
-                components = tbpSecurityZALVITRO.Controls
-                SetFieldsEnabled(components, False)
+                lobjControls = grpSecurityGeneralControls.Controls
+                SetFieldsEnabled(lobjControls, False)
+                lobjControls = tbpSecurityNSE.Controls
+                SetFieldsEnabled(lobjControls, False)
+                lobjControls = tbpSecurityZALVITRO.Controls
+                SetFieldsEnabled(lobjControls, False)
 
                 btnSecuritySearch.Visible = False
                 btnSecurityDelete.Visible = False
@@ -380,32 +380,32 @@ Partial Public Class frmSecurity
     ''' Decodes the permission bit mask into the five check boxes. For example, 5 means 1 plus 4,
     ''' which checks equity and derivatives. Bits above 16 are ignored.
     ''' </summary>
-    Private Sub PopulateSecurityComboBoxes(ByVal m As Integer)
+    Private Sub PopulateSecurityComboBoxes(ByVal pintPermissions As Integer)
 
 
-        ' Everything is cleared first so bits missing from m come out unchecked.
+        ' Everything is cleared first so bits missing from pintPermissions come out unchecked.
         chkSecurityVieEquity.Checked = False
         chkSecurityVieEquityT2t.Checked = False
         chkSecurityVieDerivatices.Checked = False
         chkSecurityVieCurrencyDerivatices.Checked = False
         chkSecurityVieCommodity.Checked = False
 
-        If (m And 1) <> 0 Then
+        If (pintPermissions And 1) <> 0 Then
             chkSecurityVieEquity.Checked = True
         End If
 
-        If (m And 2) <> 0 Then
+        If (pintPermissions And 2) <> 0 Then
             chkSecurityVieEquityT2t.Checked = True
         End If
 
-        If (m And 4) <> 0 Then
+        If (pintPermissions And 4) <> 0 Then
             chkSecurityVieDerivatices.Checked = True
         End If
 
-        If (m And 8) <> 0 Then
+        If (pintPermissions And 8) <> 0 Then
             chkSecurityVieCurrencyDerivatices.Checked = True
         End If
-        If (m And 16) <> 0 Then
+        If (pintPermissions And 16) <> 0 Then
             chkSecurityVieCommodity.Checked = True
         End If
     End Sub
@@ -438,8 +438,8 @@ Partial Public Class frmSecurity
         Me.grpSearchScriplist.AllowColumnReorder = True
 
 
-        Dim ControlInfo As Control.ControlCollection = grpSecurityGeneralControls.Controls
-        SetFieldsEnabled(ControlInfo, False)
+        Dim lobjControls As Control.ControlCollection = grpSecurityGeneralControls.Controls
+        SetFieldsEnabled(lobjControls, False)
 
         EnableComponents(False)
         tbpSecurityNSE.Enabled = False
@@ -462,56 +462,56 @@ Partial Public Class frmSecurity
                 MyMessage.Show(REQUIRED_FIELDS_ARE_NOT_FILLED, strEmpty(), Me.Text, CustomDialogIcons.iconError)
             Else
 
-                Dim Columns(), KeySet() As String
+                Dim lstrColumns(), lstrValues() As String
 
-                Dim Parameters, KeySets As Control.ControlCollection
+                Dim lobjControls, lobjFieldControls As Control.ControlCollection
 
                 ' An empty symbol id means a new security. The record then uses the ROW_DATA_START
                 ' and ROW_COLUMN_NAME rows of the template built in ResetSecurity. Otherwise it
                 ' uses rows 3 and 2 of the loaded detail.
                 If CType(Me.txtSecurityAdministrationSymbolId, TextBox).Text.Trim = strEmpty() Then
 
-                    KeySets = grpSecurityGeneralControls.Controls
+                    lobjFieldControls = grpSecurityGeneralControls.Controls
 
-                    PopulateRecordHelper(KeySets, m_objData, ROW_DATA_START, ROW_COLUMN_NAME)
+                    PopulateRecordHelper(lobjFieldControls, m_objData, ROW_DATA_START, ROW_COLUMN_NAME)
 
                     ' Permissions come from the check boxes, not from a text field, so they are
                     ' set after the other fields are copied.
                     m_objData.setFieldByName(ROW_DATA_START, f_Permissions, CStr(GetPermissionBits()), ROW_COLUMN_NAME)
 
-                    Columns = m_objData.getRecord(ROW_COLUMN_NAME)
+                    lstrColumns = m_objData.getRecord(ROW_COLUMN_NAME)
 
-                    KeySet = m_objData.getRecord(ROW_DATA_START)
+                    lstrValues = m_objData.getRecord(ROW_DATA_START)
 
                 Else
 
-                    KeySets = grpSecurityGeneralControls.Controls
+                    lobjFieldControls = grpSecurityGeneralControls.Controls
 
-                    PopulateRecordHelper(KeySets, m_objData, 3, 2)
+                    PopulateRecordHelper(lobjFieldControls, m_objData, 3, 2)
 
                     m_objData.setFieldByName(3, f_Permissions, CStr(GetPermissionBits()), 2)
 
-                    Columns = m_objData.getRecord(2)
+                    lstrColumns = m_objData.getRecord(2)
 
-                    KeySet = m_objData.getRecord(3)
+                    lstrValues = m_objData.getRecord(3)
 
                 End If
 
 
-                Dim ResultantData As String
+                Dim lstrResponse As String
 
                 ' ReDim's bound is the upper index, so this adds three trailing Nothing elements.
                 ' A length of 10 becomes 13.
-                ReDim Preserve Columns(Columns.Length + 2)
+                ReDim Preserve lstrColumns(lstrColumns.Length + 2)
 
-                ReDim Preserve KeySet(KeySet.Length + 2)
+                ReDim Preserve lstrValues(lstrValues.Length + 2)
 
                 Try
 
                     If CType(Me.txtSecurityAdministrationSymbolId, TextBox).Text.Trim = strEmpty() Then
-                        ResultantData = m_Servlet.GetDataFromServer(SERVLET_NAME_ADD_SECURITY, Columns, KeySet, False, Nothing)
+                        lstrResponse = m_Servlet.GetDataFromServer(SERVLET_NAME_ADD_SECURITY, lstrColumns, lstrValues, False, Nothing)
                     Else
-                        ResultantData = m_Servlet.GetDataFromServer(SERVLET_NAME_EDIT_SECURITY, Columns, KeySet, False, Nothing)
+                        lstrResponse = m_Servlet.GetDataFromServer(SERVLET_NAME_EDIT_SECURITY, lstrColumns, lstrValues, False, Nothing)
                     End If
                 Catch ex As Exception
                     ' On a request failure the add or edit flag stays set, so Save can be retried
@@ -522,17 +522,17 @@ Partial Public Class frmSecurity
                     Exit Sub
                 End Try
 
-                m_SecurityRecord = New RecordHelper(ResultantData)
+                m_SecurityRecord = New RecordHelper(lstrResponse)
 
-                Dim Splits() As String
+                Dim lstrReplyParts() As String
 
                 ' The reply is pipe-delimited: element 0 is the status flag and element 1 the
                 ' error text.
-                Splits = ResultantData.Split("|"c)
+                lstrReplyParts = lstrResponse.Split("|"c)
 
-                If Splits(0) <> SUCCESS_FLAG Then
+                If lstrReplyParts(0) <> SUCCESS_FLAG Then
 
-                    MyMessage.Show(Splits(1).ToString, strEmpty(), Me.Text, CustomDialogIcons.iconError)
+                    MyMessage.Show(lstrReplyParts(1).ToString, strEmpty(), Me.Text, CustomDialogIcons.iconError)
                     Exit Sub
 
                 Else
@@ -556,8 +556,8 @@ Partial Public Class frmSecurity
                     bIsAdd = False
                     bIsEdit = False
                     ' After a successful save the general fields go back to read-only.
-                    Parameters = grpSecurityGeneralControls.Controls
-                    SetFieldsEnabled(Parameters, False)
+                    lobjControls = grpSecurityGeneralControls.Controls
+                    SetFieldsEnabled(lobjControls, False)
                 End If
 
             End If
@@ -574,12 +574,12 @@ Partial Public Class frmSecurity
             Me.tbpSecurityNSE.Enabled = False
             Me.tbpSecurityZALVITRO.Enabled = False
 
-            Dim ResultantData As String
+            Dim lstrRecord As String
 
-            Dim Parameters As Control.ControlCollection
+            Dim lobjControls As Control.ControlCollection
 
-            Parameters = grpSecurityGeneralControls.Controls
-            SetFieldsEnabled(Parameters, True)
+            lobjControls = grpSecurityGeneralControls.Controls
+            SetFieldsEnabled(lobjControls, True)
 
             Me.btnSecuritySearch.Enabled = False
             Me.btnSecurityDelete.Enabled = False
@@ -588,12 +588,12 @@ Partial Public Class frmSecurity
 
             bIsAdd = True
 
-            Parameters = grpSecurityGeneralControls.Controls
+            lobjControls = grpSecurityGeneralControls.Controls
             ' Builds an empty record from the control names so AddSecurity has a column-name row
             ' to write against.
-            ResultantData = PopulateRecord(Parameters)
+            lstrRecord = PopulateRecord(lobjControls)
 
-            m_objData = New RecordHelper(ResultantData)
+            m_objData = New RecordHelper(lstrRecord)
 
         Catch ex As Exception
             Me.Cursor = Cursors.Default
@@ -611,10 +611,10 @@ Partial Public Class frmSecurity
     ''' </summary>
     Private Sub EditSecurity(ByVal sender As Object, ByVal e As EventArgs)
         If (CType(Me.txtSecurityAdministrationSymbolId, TextBox).Text.Trim <> strEmpty()) Then
-            Dim TabControles As Control.ControlCollection
+            Dim lobjControls As Control.ControlCollection
 
-            TabControles = grpSecurityGeneralControls.Controls
-            SetFieldsEnabled(TabControles, True)
+            lobjControls = grpSecurityGeneralControls.Controls
+            SetFieldsEnabled(lobjControls, True)
 
             Me.btnSecuritySave.Enabled = True
             bIsEdit = True
@@ -631,7 +631,7 @@ Partial Public Class frmSecurity
     ''' of m_objData.
     ''' </summary>
     Private Sub CancelEditSecurity(ByVal sender As Object, ByVal e As EventArgs)
-        Dim Parameters As Control.ControlCollection
+        Dim lobjControls As Control.ControlCollection
 
         If (bIsAdd) Then
 
@@ -643,12 +643,12 @@ Partial Public Class frmSecurity
             bIsAdd = False
 
             Me.btnSecurityEdit.Enabled = True
-            Parameters = grpSecurityGeneralControls.Controls
-            SetFieldsEnabled(Parameters, False)
+            lobjControls = grpSecurityGeneralControls.Controls
+            SetFieldsEnabled(lobjControls, False)
             Me.btnSecuritySave.Enabled = False
 
-            Parameters = grpSecurityGeneralControls.Controls
-            ResetFields(Parameters)
+            lobjControls = grpSecurityGeneralControls.Controls
+            ResetFields(lobjControls)
 
         Else
             If (bIsEdit) Then
@@ -656,8 +656,8 @@ Partial Public Class frmSecurity
                 ' enabled.
                 If Me.grpSearchScriplist.SelectedItems.Count > 0 AndAlso Me.grpSearchScriplist.SelectedItems(0) IsNot Nothing Then
 
-                    Parameters = grpSecurityGeneralControls.Controls
-                    PopulateForm(Parameters, 3, 2)
+                    lobjControls = grpSecurityGeneralControls.Controls
+                    PopulateForm(lobjControls, 3, 2)
                     Me.btnSecuritySearch.Enabled = True
                     Me.btnSecurityDelete.Enabled = True
 
@@ -665,8 +665,8 @@ Partial Public Class frmSecurity
 
                     Me.btnSecurityEdit.Enabled = True
 
-                    Parameters = grpSecurityGeneralControls.Controls
-                    SetFieldsEnabled(Parameters, False)
+                    lobjControls = grpSecurityGeneralControls.Controls
+                    SetFieldsEnabled(lobjControls, False)
                     Me.btnSecuritySave.Enabled = False
 
                 End If
@@ -702,16 +702,16 @@ Partial Public Class frmSecurity
     ''' Only the first selected script is used. The sender window is closed and this form is shown
     ''' again.
     ''' </summary>
-    Private Sub SetSecuritySymbol(ByVal sender As Object, ByVal M_e As ISearchEventArgs)
-        Dim ScriptCollection As Utilities.ScriptCollection
-        Dim Script As Utilities.IScript
-        If M_e IsNot Nothing AndAlso M_e.Script IsNot Nothing Then
-            ScriptCollection = M_e.Script
-            If ScriptCollection.Count > 0 Then
-                Script = ScriptCollection.Item(0)
-                Me.txtSecurityAdministrationId.Text = Script.Symbol
-                ' The cast assumes the selected script is a SecurityBase.
-                Me.txtSecurityAdministrationSeries.Text = CType(Script, Utilities.SecurityBase).Series
+    Private Sub SetSecuritySymbol(ByVal sender As Object, ByVal e As ISearchEventArgs)
+        Dim lobjScripts As Utilities.ScriptCollection
+        Dim lobjScript As Utilities.IScript
+        If e IsNot Nothing AndAlso e.Script IsNot Nothing Then
+            lobjScripts = e.Script
+            If lobjScripts.Count > 0 Then
+                lobjScript = lobjScripts.Item(0)
+                Me.txtSecurityAdministrationId.Text = lobjScript.Symbol
+                ' The cast assumes the selected lobjScript is a SecurityBase.
+                Me.txtSecurityAdministrationSeries.Text = CType(lobjScript, Utilities.SecurityBase).Series
             End If
         End If
 
@@ -733,12 +733,12 @@ Partial Public Class frmSecurity
         ' selecting it.
         If m_UtilityEMS.IsValidExchange(EX_NSE_VALUE) Then
 
-            Dim NSEData As String
+            Dim lstrNSETabText As String
 
-            NSEData = m_UtilityEMS.GetExchangeString(EX_NSE_VALUE) + MESSAGE_STRING_NUMBER
+            lstrNSETabText = m_UtilityEMS.GetExchangeString(EX_NSE_VALUE) + MESSAGE_STRING_NUMBER
             ' MyText and Text are both set to the same label.
-            tbpSecurityNSE.MyText = NSEData
-            tbpSecurityNSE.Text = NSEData
+            tbpSecurityNSE.MyText = lstrNSETabText
+            tbpSecurityNSE.Text = lstrNSETabText
         Else
 
             If grpSecurityFeaturewiseTabControl.Controls.Contains(tbpSecurityNSE) Then
@@ -749,11 +749,11 @@ Partial Public Class frmSecurity
         End If
         If m_UtilityEMS.IsValidExchange(EX_ZALVITRO_VALUE) Then
 
-            Dim ZALVITROData As String
+            Dim lstrZALVITROTabText As String
 
-            ZALVITROData = m_UtilityEMS.GetExchangeString(EX_ZALVITRO_VALUE) + MESSAGE_STRING_NUMBER
-            tbpSecurityZALVITRO.MyText = ZALVITROData
-            tbpSecurityZALVITRO.Text = ZALVITROData
+            lstrZALVITROTabText = m_UtilityEMS.GetExchangeString(EX_ZALVITRO_VALUE) + MESSAGE_STRING_NUMBER
+            tbpSecurityZALVITRO.MyText = lstrZALVITROTabText
+            tbpSecurityZALVITRO.Text = lstrZALVITROTabText
         Else
 
             If grpSecurityFeaturewiseTabControl.Controls.Contains(tbpSecurityZALVITRO) Then
@@ -774,9 +774,9 @@ Partial Public Class frmSecurity
                 grpSecurityFeaturewiseTabControl.SelectedTab = tbpSecurityNSE
             End If
 
-            Dim Components As Control.ControlCollection
-            Components = tbpSecurityZALVITRO.Controls
-            SetFieldsEnabled(Components, True)
+            Dim lobjControls As Control.ControlCollection
+            lobjControls = tbpSecurityZALVITRO.Controls
+            SetFieldsEnabled(lobjControls, True)
         Else
             tbpSecurityZALVITRO.BringToFront()
             grpSecurityFeaturewiseTabControl.SelectedTab = tbpSecurityZALVITRO

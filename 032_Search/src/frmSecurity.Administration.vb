@@ -710,7 +710,7 @@ Partial Public Class frmSecurity
             If lobjScripts.Count > 0 Then
                 lobjScript = lobjScripts.Item(0)
                 Me.txtSecurityAdministrationId.Text = lobjScript.Symbol
-                ' The cast assumes the selected lobjScript is a SecurityBase.
+                ' The cast assumes the selected script is a SecurityBase.
                 Me.txtSecurityAdministrationSeries.Text = CType(lobjScript, Utilities.SecurityBase).Series
             End If
         End If

@@ -231,21 +231,21 @@ Partial Public Class frmSecurity
         dockmanger.Contents.Item(0).Docked = True
     End Sub
 
-    Private Sub SelectedSecurity(ByVal keySet As String, ByVal Value As String)
+    Private Sub SelectedSecurity(ByVal pstrSearchType As String, ByVal pstrSearchValue As String)
         ' The arrays have five elements but only indexes 0 to 2 are filled. The rest stay Nothing
         ' when passed on.
-        Dim KeySets(4) As String
-        Dim Values(4) As String
+        Dim lstrParameterNames(4) As String
+        Dim lstrParameterValues(4) As String
         Me.Cursor = Cursors.WaitCursor
 
-        KeySets(0) = f_Id
-        Values(0) = CStr(m_SecurityId)
+        lstrParameterNames(0) = f_Id
+        lstrParameterValues(0) = CStr(m_SecurityId)
 
-        KeySets(1) = PARAMETER_SEARCH_TYPE
-        Values(1) = keySet
+        lstrParameterNames(1) = PARAMETER_SEARCH_TYPE
+        lstrParameterValues(1) = pstrSearchType
 
-        KeySets(2) = PARAMETER_SEARCH_VALUE
-        Values(2) = Value
+        lstrParameterNames(2) = PARAMETER_SEARCH_VALUE
+        lstrParameterValues(2) = pstrSearchValue
 
         Try
 
@@ -255,7 +255,7 @@ Partial Public Class frmSecurity
 
             ' The detail arrives through objCallBack. The wait cursor is reset there only on a
             ' success flag.
-            m_Servlet.GetDataFromServer(SERVLET_NAME_GET_SECURITY_DETAIL, KeySets, Values, False, objCallBack)
+            m_Servlet.GetDataFromServer(SERVLET_NAME_GET_SECURITY_DETAIL, lstrParameterNames, lstrParameterValues, False, objCallBack)
 
         Catch ex As Exception
             Me.Cursor = Cursors.Default

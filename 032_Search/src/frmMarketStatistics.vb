@@ -56,7 +56,7 @@ Public Class frmMarketStatistics
     Public Declare Function GetInputState Lib "user32" () As Long
 
     <DllImport("user32.dll", EntryPoint:="SendMessageW")> _
-    Private Shared Function APISendMessage(ByVal p0 As IntPtr, ByVal p1 As UInt32, ByVal p2 As Int32, ByVal p3 As Int32) As Integer
+    Private Shared Function APISendMessage(ByVal hWnd As IntPtr, ByVal msg As UInt32, ByVal wParam As Int32, ByVal lParam As Int32) As Integer
     End Function
 
     Private IS_MinimizeSet As Boolean = False

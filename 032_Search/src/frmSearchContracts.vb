@@ -122,7 +122,7 @@ Partial Public Class frmSearchContracts
     ''' window's procedure has handled the message.
     ''' </summary>
     <System.Runtime.InteropServices.DllImport("user32.dll", EntryPoint:="SendMessageW")>
-    Private Shared Function SendMessage(ByVal p0 As System.IntPtr, ByVal p1 As UInteger, ByVal p2 As Integer, ByVal p3 As Integer) As Integer
+    Private Shared Function SendMessage(ByVal hWnd As System.IntPtr, ByVal msg As UInteger, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
     End Function
     ''' <summary>
     ''' A Shared field initializer, so it runs once for the type before first use, not once per

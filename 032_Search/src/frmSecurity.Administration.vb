@@ -56,7 +56,7 @@ Partial Public Class frmSecurity
                     Or lobjControl.GetType.ToString = TYPE_COMBO_BOX Then
                     ' Substring(3) assumes every matching control name is at least three
                     ' characters long, or it throws.
-                    ControlsWithValues = ControlsWithValues & CType(lobjControl.Name.ToString, String).Substring(3) & "|"
+                    ControlsWithValues = ControlsWithValues & lobjControl.Name.Substring(3) & "|"
                     ControlIdentifiers &= "|"
                 End If
             End While
@@ -88,22 +88,22 @@ Partial Public Class frmSecurity
                 If lobjControl.GetType.ToString = TYPE_TEXT_BOX Then
 
                     ' Text is trimmed before storing, so whitespace-only input is stored as empty.
-                    pobjRecord.setFieldByName(pintRow, CType(lobjControl.Name.ToString, String).Substring(3), lobjControl.Text.Trim, pintColumnNameRow)
+                    pobjRecord.setFieldByName(pintRow, lobjControl.Name.Substring(3), lobjControl.Text.Trim, pintColumnNameRow)
 
                 End If
 
                 If lobjControl.GetType.ToString = TYPE_DATE_TIME_PICKER Then
 
-                    pobjRecord.setFieldByName(pintRow, CType(lobjControl.Name.ToString, String).Substring(3), Format(CType(lobjControl, DateTimePicker).Value, CUSTOM_DATE_FORMAT), pintColumnNameRow)
+                    pobjRecord.setFieldByName(pintRow, lobjControl.Name.Substring(3), Format(CType(lobjControl, DateTimePicker).Value, CUSTOM_DATE_FORMAT), pintColumnNameRow)
 
                 End If
 
                 If lobjControl.GetType.ToString = TYPE_CHECK_BOX Then
 
                     If CType(lobjControl, CheckBox).Checked Then
-                        pobjRecord.setFieldByName(pintRow, CType(lobjControl.Name.ToString, String).Substring(3), CHECK_BOX_ON, pintColumnNameRow)
+                        pobjRecord.setFieldByName(pintRow, lobjControl.Name.Substring(3), CHECK_BOX_ON, pintColumnNameRow)
                     Else
-                        pobjRecord.setFieldByName(pintRow, CType(lobjControl.Name.ToString, String).Substring(3), CHECK_BOX_OFF, pintColumnNameRow)
+                        pobjRecord.setFieldByName(pintRow, lobjControl.Name.Substring(3), CHECK_BOX_OFF, pintColumnNameRow)
                     End If
                 End If
 

@@ -409,17 +409,17 @@ Partial Public Class RightsLimits : Inherits GUI.cmpUserControl
 
     End Function
 
-    Private Shared Sub ClearAllCheckedOption(ByRef this As Control.ControlCollection, ByVal intNum As Integer)
+    Private Shared Sub ClearAllCheckedOption(ByRef pobjControls As Control.ControlCollection, ByVal intNum As Integer)
 
         ' Everything is unchecked first, so boxes whose bit is clear end up unchecked rather than
         ' keeping an old state. Only direct children of the collection are visited.
-        For Each objControl As Control In this
+        For Each objControl As Control In pobjControls
             If objControl.GetType.ToString() = TYPE_CHECK_BOX Then
                 CType(objControl, CheckBox).Checked = False
             End If
         Next
 
-        For Each objControl As Control In this
+        For Each objControl As Control In pobjControls
 
             If objControl.GetType.ToString() = TYPE_CHECK_BOX Then
 
@@ -435,10 +435,10 @@ Partial Public Class RightsLimits : Inherits GUI.cmpUserControl
 
     End Sub
 
-    Private Shared Function GetNumberOfCheckedOption(ByRef this As Control.ControlCollection) As Integer
+    Private Shared Function GetNumberOfCheckedOption(ByRef pobjControls As Control.ControlCollection) As Integer
         Dim lintTotalSelectedOptions As Integer
 
-        For Each objControl As Control In this
+        For Each objControl As Control In pobjControls
             If objControl.GetType.ToString() = TYPE_CHECK_BOX Then
 
                 If CType(objControl, CheckBox).Checked Then

@@ -406,12 +406,12 @@ Partial Public Class frmSearchContracts
 
 #Region "Worker Thread event functions..."
     Private Sub BackgroundWorker_DoWork _
-                (ByVal e As Object, _
-                 ByVal m As System.ComponentModel.DoWorkEventArgs)
+                (ByVal sender As Object, _
+                 ByVal e As System.ComponentModel.DoWorkEventArgs)
 
         ' TryCast gives Nothing if any other argument type is passed, and the first args field
         ' access then throws.
-        Dim args As DoWorkCopyArgs = TryCast(m.Argument, DoWorkCopyArgs)
+        Dim args As DoWorkCopyArgs = TryCast(e.Argument, DoWorkCopyArgs)
 
         'Fetch the data from cache
         Dim objScripsInfo As ScriptCollection = Nothing
@@ -488,8 +488,8 @@ Partial Public Class frmSearchContracts
     End Sub
 
     Private Sub BackgroundWorker_RunWorkerCompleted _
-                (ByVal e As Object, _
-                 ByVal m As System.ComponentModel.RunWorkerCompletedEventArgs)
+                (ByVal sender As Object, _
+                 ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
 
         lvwSearchResult.BeginUpdate()
 

@@ -415,39 +415,39 @@ Partial Public Class frmSearchContracts
     ''' exchange, Id2 market, Id3 id, Id4 instrument, Id5 symbol, Id6 expiry, Id7 the group text.
     ''' </summary>
     Private Sub IBasketManagement_AddContractsFromOuterClass(ByVal exchangeId As Integer, ByVal marketId As Integer, ByVal id As String, ByVal instrumentName As String, Optional ByVal symbol As String = "", Optional ByVal strExpiry As String = "")
-        Dim objd As d
-        objd = New d()
-        objd.Id1 = exchangeId
-        objd.Id2 = marketId
-        objd.Id3 = id
-        objd.Id4 = instrumentName
-        objd.Id5 = symbol
-        objd.Id6 = strExpiry
-        objd.Id7 = cbGroup.Text
+        Dim objSearchArgs As BasketSearchArgs
+        objSearchArgs = New BasketSearchArgs()
+        objSearchArgs.Id1 = exchangeId
+        objSearchArgs.Id2 = marketId
+        objSearchArgs.Id3 = id
+        objSearchArgs.Id4 = instrumentName
+        objSearchArgs.Id5 = symbol
+        objSearchArgs.Id6 = strExpiry
+        objSearchArgs.Id7 = cbGroup.Text
         IBasketManagement_AddContracts(exchangeId, marketId)
         Me.Invalidate()
-        If Not objd Is Nothing Then
+        If Not objSearchArgs Is Nothing Then
             ' A BackgroundWorker that is still busy throws InvalidOperationException on
             ' RunWorkerAsync, so a new search must wait for the previous one to complete.
-            Me.mobjBackGroundWorker.RunWorkerAsync(objd)
+            Me.mobjBackGroundWorker.RunWorkerAsync(objSearchArgs)
         End If
     End Sub
     Private Sub IBasketManagement_RepoAddContractsFromOuterClass(ByVal exchangeId As Integer, ByVal marketId As Integer, ByVal id As String, ByVal instrumentName As String, ByVal symbol As String, ByVal strExpiry As String, Optional ByVal settlementtype As String = Nothing, Optional ByVal repotype As String = Nothing, Optional ByVal tenure As String = Nothing, Optional ByVal repoexpirydate As String = Nothing, Optional ByVal Series As String = Nothing)
-        Dim objd As d
-        objd = New d()
-        objd.Id1 = exchangeId
-        objd.Id2 = marketId
-        objd.Id3 = id
-        objd.Id4 = instrumentName
-        objd.Id5 = symbol
-        objd.Id6 = strExpiry
+        Dim objSearchArgs As BasketSearchArgs
+        objSearchArgs = New BasketSearchArgs()
+        objSearchArgs.Id1 = exchangeId
+        objSearchArgs.Id2 = marketId
+        objSearchArgs.Id3 = id
+        objSearchArgs.Id4 = instrumentName
+        objSearchArgs.Id5 = symbol
+        objSearchArgs.Id6 = strExpiry
         ' In this overload Id7 carries the settlement type, not the group text. Id8 to Id11 carry
         ' repo type, tenure, repo expiry date and series.
-        objd.Id7 = settlementtype
-        objd.Id8 = repotype
-        objd.Id9 = tenure
-        objd.Id10 = repoexpirydate
-        objd.Id11 = Series
+        objSearchArgs.Id7 = settlementtype
+        objSearchArgs.Id8 = repotype
+        objSearchArgs.Id9 = tenure
+        objSearchArgs.Id10 = repoexpirydate
+        objSearchArgs.Id11 = Series
 
         Try
             Me.Cursor = Cursors.WaitCursor
@@ -456,8 +456,8 @@ Partial Public Class frmSearchContracts
                 IBasketManagement_AddContracts(exchangeId, marketId)
                 Me.Invalidate()
 
-                If Not objd Is Nothing Then
-                    Me.mobjBackGroundWorker.RunWorkerAsync(objd)
+                If Not objSearchArgs Is Nothing Then
+                    Me.mobjBackGroundWorker.RunWorkerAsync(objSearchArgs)
                 Else
                     Me.Cursor = Cursors.Default
                 End If
@@ -467,11 +467,11 @@ Partial Public Class frmSearchContracts
     End Sub
 
     Private Sub IBasketManagement_SlbAddContractsFromOuterClass(ByVal exchangeId As Integer, ByVal marketId As Integer, ByVal id As String, ByVal contractSelector As ContractSelector.REPOContractSelector)
-        Dim objd As d
+        Dim objSearchArgs As BasketSearchArgs
 
         ' SLB slots differ again: Id3 symbol, Id5 maturity date, Id6 security type, and Id7 to Id9
         ' settlement type, repo type and tenure. Id4 is left unset.
-        objd = New d With {.Id1 = exchangeId, _
+        objSearchArgs = New BasketSearchArgs With {.Id1 = exchangeId, _
         .Id2 = marketId, _
         .Id3 = contractSelector.Symbol, _
         .Id5 = contractSelector.MaturityDate, _
@@ -487,8 +487,8 @@ Partial Public Class frmSearchContracts
                 IBasketManagement_AddContracts(exchangeId, marketId)
                 Me.Invalidate()
 
-                If Not objd Is Nothing Then
-                    Me.mobjBackGroundWorker.RunWorkerAsync(objd)
+                If Not objSearchArgs Is Nothing Then
+                    Me.mobjBackGroundWorker.RunWorkerAsync(objSearchArgs)
                 Else
                     Me.Cursor = Cursors.Default
                 End If

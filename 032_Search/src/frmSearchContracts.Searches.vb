@@ -44,7 +44,7 @@ Partial Public Class frmSearchContracts
     Private mUnhidden As Boolean
 
     ''' <summary>The search of the basket screens: exchange, market, id, instrument, symbol, expiry and what each adds.</summary>
-    Private Class d
+    Private Class BasketSearchArgs
         Public Id1, Id2, Id3, Id4, Id5, Id6, Id7, Id8, Id9, Id10, Id11 As Object
     End Class
 #End Region

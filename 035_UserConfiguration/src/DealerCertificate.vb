@@ -649,10 +649,10 @@ Public Class DealerCertificate : Inherits GUI.cmpUserControl
     End Sub
 
     Private Sub btnGetMarketType_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
-        Dim walletId As Integer
+        Dim ExchangeId As Integer
         Dim MarketId As Integer
         Try
-            walletId = mobjUtilityEMS.GetExchangeId(CType(cboUCEExchange, ComboBox).Text)
+            ExchangeId = mobjUtilityEMS.GetExchangeId(CType(cboUCEExchange, ComboBox).Text)
             MarketId = mobjUtilityEMS.GetMarketId(CType(cboUCEMarket, ComboBox).Text)
 
         Catch Exc As Exception

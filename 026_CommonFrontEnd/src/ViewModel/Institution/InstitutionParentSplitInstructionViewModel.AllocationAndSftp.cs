@@ -19,7 +19,7 @@ namespace CommonFrontEnd.ViewModel.Institution
 	public partial class InstitutionParentSplitInstructionViewModel : BaseViewModel
 	{
         /// <summary>
-        /// CMP#559: Create Allocation Report - For Parent Batch 
+        /// Create Allocation Report - For Parent Batch 
         /// </summary>
         public void GenerateAllocationFile()
 		{
@@ -136,7 +136,7 @@ namespace CommonFrontEnd.ViewModel.Institution
 			}
 		}
 
-		// CMP#559: Create Allocation Report - For Parent Batch
+		// Create Allocation Report - For Parent Batch
 		public void FourPMCreateAllocationReportForParentBatch(bool IsIncrementalFile)
 		{
 			StringBuilder ArFilePathBuilder = new StringBuilder(ConstantDigit.AMO_BatchSize255);
@@ -149,7 +149,7 @@ namespace CommonFrontEnd.ViewModel.Institution
 			string OutPutFilePath = string.Empty;
 			bool IsRequiredOrder = false;
 
-			//CMP#626: PVT_BUG_FIX: To avoid 2Am order in Allocation report
+			// To avoid 2Am order in Allocation report
 			TitleBarHelperClass.GetPrivateProfileString(Constants.SemiColon, Constants.AllocationReportLastCalled, Constants.GenericErrorMsg, IncrementalFileLastCalledTime, ConstantDigit.AMO_BatchSize255, MainWindowVM.INSTINIPath.ToString());
 			DateTime ARLastCalledDateTimeValue;
 			string LastIncrementalFileTime = Convert.ToString(IncrementalFileLastCalledTime);
@@ -204,7 +204,7 @@ namespace CommonFrontEnd.ViewModel.Institution
 						// another parent.
 						IsRequiredOrder = false;
 
-						//CMP#728-ORDER BOLT : Allocation Report contains Bolted Order
+						// Allocation Report contains Bolted Order
 						if (ParentStatusValue(Links.Key) == 1 || ParentStatusValue(Links.Key) == 2)
 						{
 							foreach(int LinksID in Links.Value )
@@ -256,7 +256,7 @@ namespace CommonFrontEnd.ViewModel.Institution
 							{
 								if (!IsRequiredOrder)
 								{
-									// CMP#626: Include Only required Orders in Allocation Report
+									// Include Only required Orders in Allocation Report
 									쌔싊.Remove(Links.Key);
 									쌔슺.Remove(Links.Key);
 								}
@@ -437,7 +437,7 @@ namespace CommonFrontEnd.ViewModel.Institution
 				쌔쌞.CreatedMemberBy = orgOrderInfo.CreatedMemberBy;
 				쌔쌞.CreatedTraderBy = orgOrderInfo.CreatedTraderBy;
 
-				//CMP-627-Pre trade Checks and error code
+				// Pre trade Checks and error code
 				쌔쌞.UpdatedMemberBy = GETInstance.InstId;
 				쌔쌞.UpdatedTraderBy = GETInstance.DealerId;
 

@@ -12,7 +12,8 @@ Namespace a
 
         ''' <summary>
         ''' kz gets one slot for every accessor of the class, up to the highest slot in
-        ''' fn.5.vb, before the first accessor runs. Every slot stays Nothing, so each accessor asks la.
+        ''' fn.NamedPlaceholders.vb, before the first accessor runs. Every slot stays Nothing, so
+        ''' each accessor asks la.
         ''' </summary>
         Shared Sub New()
             kz = New String(SlotCount - 1) {}

@@ -91,7 +91,7 @@ Partial Public Class frmListOrders
             intColEventStatusCodeIndex = CType(lvwOrders, FasTradeListview.VirtualObjectListView).GetColumnIndex(EDIT_COLUMN_EVENTSTATUSCODE)
             intColExchangeIndex = CType(lvwOrders, FasTradeListview.VirtualObjectListView).GetColumnIndex(EDIT_COLUMN_EXCHANGE)
             intColMarketIndex = CType(lvwOrders, FasTradeListview.VirtualObjectListView).GetColumnIndex(EDIT_COLUMN_MARKET)
-            'Bug #309 - Pop up through which user can modify multiple order has to be deterministic based on first selected order.
+            'Pop up through which user can modify multiple order has to be deterministic based on first selected order.
             intColOrderNOIndex = CType(lvwOrders, FasTradeListview.VirtualObjectListView).GetColumnIndex(EDIT_COLUMN_ORDER_NUMBER)
 
             Dim strSymbol As String = M_STR_EMPTY
@@ -103,7 +103,7 @@ Partial Public Class frmListOrders
             ' selected row. Editing several orders is refused unless the symbol, order number,
             ' rejected message and event status columns are all present.
             If (intColSymbolIndex <> -999 AndAlso intColOrderNOIndex <> -999 AndAlso intColRejectedMessageIndex <> -999 AndAlso intColEventStatusCodeIndex <> -999) Then
-                'Bug #309 - Pop up through which user can modify multiple order has to be deterministic based on first selected order.
+                'Pop up through which user can modify multiple order has to be deterministic based on first selected order.
 
                 strSymbol = m_SelectOrder.SubItems(intColOrderNOIndex).Text.Trim()
                 strSymbol = strSymbol & CHR_PIPE
@@ -495,7 +495,7 @@ Partial Public Class frmListOrders
                     intColDpTypeIndex = -999
                     intColDpTypeIndex = lvwOrders.GetColumnIndex(LVOColumn.ORDER_COLUMN_PROTYPE)
 
-                    'Issue #759 - Order Modification popup should show "Participant Registration Num"(BackOffice ID) for Settlement column.
+                    'Order Modification popup should show "Participant Registration Num"(BackOffice ID) for Settlement column.
                     If (objSOrderInfo.Exchange <> EX_ZALVITRO) Then
                         If (intColDpTypeIndex <> -999) Then
                             ' For non-ZALVITRO orders with product type OWN, client type is set to
@@ -741,7 +741,7 @@ Partial Public Class frmListOrders
                         End If
                     End If
 
-                    'Bug #308 - Unable to Cancel the Orders in Fast Order Entry Feature from Order Window.
+                    'Unable to Cancel the Orders in Fast Order Entry Feature from Order Window.
                     'Initializing frmFastOrderEntry form before calling the method "EditFromListOrderForFastOrdEntry".
                     If (frmFastOrderEntry Is Nothing OrElse frmFastOrderEntry.IsDisposed) Then
                         ' The panel is created and linked to the order entry form only when
@@ -751,7 +751,7 @@ Partial Public Class frmListOrders
 
                         frmOrderEntry_Refence.EditFromListOrderForFastOrdEntry()
 
-                        'Bug #114 - 18 digits order number is not allowed in Fast order entry feature.
+                        '18 digits order number is not allowed in Fast order entry feature.
                         'Setting the property AddOwnedForm of frmFastOrderEntry so the Order number textbox value will be 
                         'equal to 18 digits in Fast Order entry Panel.
                         frmOrderEntry_Refence.AddOwnedForm(frmFastOrderEntry)
@@ -762,7 +762,7 @@ Partial Public Class frmListOrders
                     'Modify Order
                     objSOrderInfo.Mode = 2
 
-                    'Bug #365 - To Cancel also from Fast Order Entry Feature from the order window 
+                    'To Cancel also from Fast Order Entry Feature from the order window 
                     'I.e If the user selects Cancel Oreder option Menu from Dropdown that should be handled in Fast Order Entry Also.
 
                     If (CType(objSOrderInfo.MarketID, Double) = Constants.General.MKT_EQUITY_VALUE OrElse CType(objSOrderInfo.MarketID, Double) = Constants.General.MKT_EGR_VALUE) Then

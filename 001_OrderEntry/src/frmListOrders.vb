@@ -576,7 +576,7 @@ Partial Public Class frmListOrders
                 ' Here the order number is compared as trimmed uppercase text, not as a number, so
                 ' "0100" does not match "100". Blank, non-numeric or non-positive values in field
                 ' 39 skip the check.
-                If pobjData.getField(0, 39).Trim.Length > 0 Then 'bug id 108719
+                If pobjData.getField(0, 39).Trim.Length > 0 Then
                     If IsNumeric(pobjData.getField(0, 39)) Then
                         If pobjData.getField(0, 39) > 0 Then
                             If pobjData.getField(0, 39).Trim.ToUpper() <> m_strCurrentSearchCriteria(4).Trim.ToUpper Then
@@ -722,7 +722,6 @@ Partial Public Class frmListOrders
 
             '' End of market data changes
 
-            '' bug id 108444
             m_objOrderLocationHash.Add(COL_INDEX_NAME_TTD.ToUpper(), 73)
             m_objOrderLocationHash.Add(FIELD_NAME_TTD.ToUpper(), 74)
             m_objOrderLocationHash.Add(COL_INDEX_NAME_ISPT_TRADE.ToUpper(), 75)

@@ -994,7 +994,7 @@ Public Class frmMasters
     ''' and market watch form. Key maps therefore work whichever embedded form has focus.
     ''' </summary>
     Private Sub frmMasters_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyUp
-        'fix for bug 4209 - when form masters key map for keys are provided and the forms which are opend are
+        'when form masters key map for keys are provided and the forms which are opend are
         'getting closed from that mapped key and that is mapped to master screen's key, it is opening 
         'Marketwatch screen.
         If e.KeyCode = Keys.Escape AndAlso sender.GetType Is GetType(frmMultiLegMW_1) Then Exit Sub

@@ -38,7 +38,7 @@ Partial Public Class frmMultiLegMW_1
 
     'TFS 3199 - code to handle AddScript in OptionChain view for each sibling to rebind scripts - cross MarketWatch handling
 
-    'TFS-3316 - only in option chain multiple script in single click comes here
+    'only in option chain multiple script in single click comes here
     Public Sub AddScriptsToOptionChain(ByVal e As ISearchEventArgs,
                                                Optional ByVal pobjContracts As Utilities.ScriptCollection = Nothing,
                                                Optional ByVal pblnScripAddedFromAlert As Boolean = False)

@@ -642,7 +642,7 @@ Partial Public Class frmMultiLegMW_1
             ' The multiple-delete flag is reset after every Delete so the next delete starts as a
             ' single delete.
             Me.MultiLegMW1.mlbnDeleteMultiple = False
-            e.Handled = True 'CCS-2490
+            e.Handled = True
         End If
 
     End Sub

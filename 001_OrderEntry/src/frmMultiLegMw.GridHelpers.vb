@@ -371,7 +371,7 @@ Partial Public Class frmMultiLegMW
                 If mainWindow.objMKtWatchVM.dataGrid.SelectedIndex > 0 Then
                     mainWindow.objMKtWatchVM.dataGrid.SelectedIndex -= 1
                 End If
-                If mainWindow.objMKtWatchVM.dataGrid.SelectedItem IsNot Nothing Then 'To solve BLT-591 and null error
+                If mainWindow.objMKtWatchVM.dataGrid.SelectedItem IsNot Nothing Then 'To solve null error
 
                     mainWindow.objMKtWatchVM.dataGrid.ScrollIntoView(mainWindow.objMKtWatchVM.dataGrid.SelectedItem)
                 End If

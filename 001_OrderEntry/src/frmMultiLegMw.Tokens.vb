@@ -212,7 +212,7 @@ Partial Public Class frmMultiLegMW
     End Function
 #End Region
 
-#Region "[Bug ID : 2046][Heading : Futures MW - Blank price column]"
+#Region "Futures MW - Blank price column"
     Private Sub FetchSubscription()
         Try
             ' RemoveHandler on a handler that is not attached does not throw, so this line is

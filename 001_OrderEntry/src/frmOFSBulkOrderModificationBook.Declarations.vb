@@ -231,7 +231,6 @@ Partial Public Class frmOFSBulkOrderModificationBook
 
         Dim objItem As System.Windows.Forms.ListViewItem = Nothing
 
-        'Bug 15646
         If Me.OrderListView().CheckBoxes Then
             intOffset = Me.OrderListView.CheckedItems.Count
             If OrderListView.CheckedItems.Count > 0 Then

@@ -375,7 +375,7 @@ Partial Public Class frmOrderExecutionSummary
         Dim pstrExchangeID As String = UtilityExchangeMarket.GetExchangeString(pobjScriptInfo.ExchangeId)
         Dim pstrMarketId As String = UtilityExchangeMarket.GetMarketString(pobjScriptInfo.MarketId)
         Try
-            ''Added conditon pobjScriptInfo is nothing case for ZALVITRO FND-797
+            ''Added conditon pobjScriptInfo is nothing case for ZALVITRO
             If String.IsNullOrWhiteSpace(m_arrStrFilter(CShort(0))) AndAlso String.IsNullOrWhiteSpace(m_arrStrFilter(CShort(6))) AndAlso String.IsNullOrWhiteSpace(m_arrStrFilter(CShort(2))) Then
                 blnSatisfiesFilter = True
             ElseIf UCase(m_arrStrFilter(CShort(0))) = Constants.General.ALL AndAlso UCase(m_arrStrFilter(CShort(6))) = Constants.General.ALL AndAlso m_arrStrFilter(CShort(2)).Trim.Length = 0 AndAlso Not pobjScriptInfo Is Nothing Then

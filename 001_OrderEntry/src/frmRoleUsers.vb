@@ -40,7 +40,7 @@ Public Class frmRoleUsers
     ''' restores the row as stored.
     ''' </summary>
     Public Class RemovedUsers
-        Inherits ListViewItem 'BOLT-3686
+        Inherits ListViewItem
         Private _strRemovedUserID As String
         Private _strRemovedUserName As String
         Private _strRemovedRowState As String
@@ -72,7 +72,7 @@ Public Class frmRoleUsers
     ''' both the lookup and the save.
     ''' </summary>
     Public Class SearchedRoles
-        Inherits ListViewItem 'BOLT-3686
+        Inherits ListViewItem
 
         Public strSearchedRoleId As String
         Public strSearchedRoleName As String
@@ -100,7 +100,7 @@ Public Class frmRoleUsers
     ''' CheckGenericUserExistsOrNot and CheckUserAssociatedAlreadyOrNot compare.
     ''' </summary>
     Public Class SearchedUsers
-        Inherits ListViewItem 'BOLT-3686
+        Inherits ListViewItem
         Public strSearchedUserID As String
         Public strSearchedUserName As String
 
@@ -129,7 +129,7 @@ Public Class frmRoleUsers
     ''' additions.
     ''' </summary>
     Public Class AssociatedUsersForSelectedRole
-        Inherits ListViewItem 'BOLT-3686
+        Inherits ListViewItem
         Private _strAssociatedID As String
         Private _strAssociatedUserID As String
         Private _strAssociatedUserName As String

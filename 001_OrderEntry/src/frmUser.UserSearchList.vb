@@ -376,7 +376,6 @@ Partial Public Class frmUser
                 End If
             End If
 
-            'PTST-915
             If pstrPTSTPermissions <> ZERO_TEXT Then
                 If cmbAccountLevel.Text.Trim = Final_EdisPledgeRequest_PreAllocation(3) Then
                     For Each depositcontrols As Control In grpUS_PTST_RadioButtons.Controls

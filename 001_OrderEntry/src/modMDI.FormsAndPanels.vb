@@ -157,7 +157,7 @@ Partial Module modMDI
                 gfrmScripAdd.SuspendLayout()
 
 
-                'Bug 14240 - Fixed update margin for Hindi
+                'Fixed update margin for Hindi
                 'Shall be moved in MW once moved over
                 If pintNoOfLegs > 1 Then
                     If frmMDI.Width >= 1600 Then
@@ -249,7 +249,7 @@ Partial Module modMDI
                     gfrmScripAddNew.SuspendLayout()
 
 
-                    'Bug 14240 - Fixed update margin for Hindi
+                    'Fixed update margin for Hindi
                     'Shall be moved in MW once moved over
                     If pintNoOfLegs > 1 Then
                         ' This overload always uses a 77 px base regardless of form width. For
@@ -265,7 +265,7 @@ Partial Module modMDI
                         ' ctlScriptAdd.
                         gfrmScripAddNew.ctlScriptAddMulti.Size = New Drawing.Size(1600, (23 * pintNoOfLegs))
                     Else
-                        'make it constant to fix screen issue #16479
+                        'make it constant to fix screen issue
 
                         If gblnIsMenuHeightExtended = False Then
                             frmMDI.ElementHost1.Height = 100

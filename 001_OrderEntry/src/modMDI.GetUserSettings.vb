@@ -126,7 +126,7 @@ Partial Module modMDI
             gblnSaveWindowLocationAndState = CBool(UserSettings.GetValueFromKey(gobjSQLLiteUserScreenFieldsCon, UserSettings.SaveWindowLocationAndState, CStr(False)))
             gblnShowDownloadScriptsWarningOnLogin = CBool(UserSettings.GetValueFromKey(gobjSQLLiteUserScreenFieldsCon, UserSettings.ShowDownloadScriptsWarningOnLogin, CStr(True)))
 
-            'RC-ZSPC-420 Change Arbitrage-Parameters
+            'Change Arbitrage-Parameters
             gstrArbitrageOrderPriceType = UserSettings.GetValueFromKey(gobjSQLLiteUserScreenFieldsCon, UserSettings.ArbitrageOrderPriceType, General.ARBITRAGE_ORDERPRICE_TYPE_LTP)
             gstrArbitrageOrderVolumeType = UserSettings.GetValueFromKey(gobjSQLLiteUserScreenFieldsCon, UserSettings.ArbitrageOrderVolumeType, General.ARBITRAGE_ORDERVOLUME_TYPE_FIXED)
             ' Defaults to empty text, unlike price and volume type, which fall back to the General

@@ -260,7 +260,6 @@ Partial Public Class BuySellFuturesControl
                 End If
 
 
-                'Bug Id 9292
                 If Not (CType(txtPrice, TextBox).Text.Trim.Length <> 0 AndAlso (CType(txtPrice, TextBox).Text.Trim <> UIConstants.GetRate)) OrElse (CType(txtPrice, TextBox).Text.Trim.Length > 0 OrElse CType(txtPrice, TextBox).Text.Trim <> UIConstants.GetZeroValue AndAlso Math.Abs(CDbl(CType(txtPrice, TextBox).Text.Trim)) = 0) Then
                     If (Not (objExchanges.ContractInfo) Is Nothing AndAlso (objExchanges.ContractInfo.NegativeFlag = UIConstants.GetN())) Then
                         chkbxAtMarket.Text = UIConstants.GetQuantity

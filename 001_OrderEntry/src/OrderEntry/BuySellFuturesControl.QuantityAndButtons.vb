@@ -336,7 +336,7 @@ Partial Public Class BuySellFuturesControl
 
 #End Region
 
-#Region "Quantity_TextChanged" 'CR_44644 to remove "." from quantity text box
+#Region "Quantity_TextChanged" 'to remove "." from quantity text box
 
     ''' <summary>
     ''' Quantity_TextChanged

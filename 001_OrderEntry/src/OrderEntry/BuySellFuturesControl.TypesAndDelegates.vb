@@ -28,7 +28,7 @@ Namespace OrderEntry
         ''' </summary>
         Public Sub GetPrice()
             Dim dblWealthPrice As Double = 0
-            Try 'Bug 24928 
+            Try
                 ' The comparison is case-sensitive against the upper-cased BUY constant, so any
                 ' other indicator value, including a lower-case buy, takes the sell path.
                 If mobjOEFutureBuySell.BuySellIndicator = Constants.General.BUY.ToUpper Then
@@ -232,7 +232,7 @@ Namespace OrderEntry
             Source
             RowState
             OrderType
-            ClientType 'Bug 16849
+            ClientType
             Settlor
             DisclosedVolume
             UserRemarks

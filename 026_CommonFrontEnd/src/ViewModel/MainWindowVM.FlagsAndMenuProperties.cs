@@ -16,142 +16,142 @@ namespace CommonFrontEnd.ViewModel
     {
         public static bool AuctionEnableFlag
         {
-            get { return 쌣쌚; }
+            get { return _auctionEnableFlag; }
             set
             {
-                쌣쌚 = value;
+                _auctionEnableFlag = value;
             }
         }
         public static string InstCustColFileSave
         {
-            get { return 쌣슭; }
+            get { return _instCustColFileSave; }
             set
             {
-                쌣슭 = value;
+                _instCustColFileSave = value;
             }
         }
 
         public string ByPassLogin
         {
-            get { return 쌣슱; }
+            get { return _byPassLogin; }
             set
             {
-                쌣슱 = value;
+                _byPassLogin = value;
             }
         }
         public string LoggingOrder
         {
-            get { return 쌣시; }
+            get { return _loggingOrder; }
             set
             {
-                쌣시 = value;
+                _loggingOrder = value;
             }
         }
 
         public static bool EqtyBcastFlag
         {
-            get { return 쌣슪; }
+            get { return _eqtyBcastFlag; }
             set
             {
-                쌣슪 = value;
+                _eqtyBcastFlag = value;
             }
         }
 
         public bool DervBcastFlag
         {
-            get { return 쌣쌄; }
+            get { return _dervBcastFlag; }
             set
             {
-                쌣쌄 = value;
+                _dervBcastFlag = value;
             }
         }
 
         public bool CurrBcastFlag
         {
-            get { return 쌣싴; }
+            get { return _currBcastFlag; }
             set
             {
-                쌣싴 = value;
+                _currBcastFlag = value;
             }
         }
 
         public static bool EqtyFlag
         {
-            get { return 쌣싦; }
+            get { return _eqtyFlag; }
             set
             {
-                쌣싦 = value;
+                _eqtyFlag = value;
             }
         }
 
         public static bool DervFlag
         {
-            get { return 쌣싃; }
+            get { return _dervFlag; }
             set
             {
-                쌣싃 = value;
+                _dervFlag = value;
             }
         }
 
         public static bool CurrFlag
         {
-            get { return 쌣싯; }
+            get { return _currFlag; }
             set
             {
-                쌣싯 = value;
+                _currFlag = value;
             }
         }
 
         public string MemberID
         {
-            get { return 쌣싗; }
+            get { return _memberID; }
             set
             {
-                쌣싗 = value;
+                _memberID = value;
             }
         }
 
         public string TraderID
         {
-            get { return 쌣싮; }
+            get { return _traderID; }
             set
             {
-                쌣싮 = value;
+                _traderID = value;
             }
         }
 
         public string DecrypterdPwd
         {
-            get { return 쌣쌛; }
+            get { return _decrypterdPwd; }
             set
             {
-                쌣쌛 = value;
+                _decrypterdPwd = value;
             }
         }
 
         public string BOWuserid
         {
-            get { return 쌣싂; }
+            get { return _bowUserid; }
             set
             {
-                쌣싂 = value;
+                _bowUserid = value;
             }
         }
 
         public string BowDecrypterdPwd
         {
-            get { return 쌣쌒; }
+            get { return _bowDecrypterdPwd; }
             set
             {
-                쌣쌒 = value;
+                _bowDecrypterdPwd = value;
             }
         }
         public string BowMappingId
         {
-            get { return 쌣식; }
+            get { return _bowMappingId; }
             set
             {
-                쌣식 = value;
+                _bowMappingId = value;
             }
         }
 
@@ -217,10 +217,10 @@ namespace CommonFrontEnd.ViewModel
         }
         public static string TitleTWSMainWindow
         {
-            get { return 쌣싘; }
+            get { return _titleTWSMainWindow; }
             set
             {
-                쌣싘 = value;
+                _titleTWSMainWindow = value;
                 // Bindings to the static title only refresh through this notification, so setting
                 // the backing field directly would leave the window title stale.
                 OnStaticPropertyChanged(b.wn.싪싐());
@@ -310,10 +310,10 @@ namespace CommonFrontEnd.ViewModel
         }
         public static string AdminDealerpswdRstVisibility
         {
-            get { return 쌣쌁; }
+            get { return _adminDealerpswdRstVisibility; }
             set
             {
-                쌣쌁 = value;
+                _adminDealerpswdRstVisibility = value;
                 OnStaticPropertyChanged(b.wn.쌗슥());
             }
         }
@@ -322,41 +322,41 @@ namespace CommonFrontEnd.ViewModel
         {
             // Each command is created lazily on first read and cached in its backing field, so
             // bindings always get the same instance.
-            get { return 쌣싊 ?? (쌣싊 = new RelayCommand(x => loadWndwLvl1Menu13(x))); }
+            get { return _loadCMW ?? (_loadCMW = new RelayCommand(x => loadWndwLvl1Menu13(x))); }
         }
 
         public static RelayCommand Saudas
         {
-            get { return 쌣심 ?? (쌣심 = new RelayCommand(LaunchSaudaBook)); }
+            get { return _saudas ?? (_saudas = new RelayCommand(LaunchSaudaBook)); }
         }
         public RelayCommand NetposScripWiseMenu
         {
-            get { return 쌣싽 ?? (쌣싽 = new RelayCommand(x => LaunchNetPosScripWise(x))); }
+            get { return _netposScripWiseMenu ?? (_netposScripWiseMenu = new RelayCommand(x => LaunchNetPosScripWise(x))); }
         }
         public RelayCommand NetposClientWiseMenu
         {
-            get { return 쌣슮 ?? (쌣슮 = new RelayCommand(x => LaunchNetPosClientWise(x))); }
+            get { return _netposClientWiseMenu ?? (_netposClientWiseMenu = new RelayCommand(x => LaunchNetPosClientWise(x))); }
         }
         public RelayCommand TraderTickerMenu
         {
-            get { return 쌣쌕 ?? (쌣쌕 = new RelayCommand(x => LaunchTraderTicker(x))); }
+            get { return _traderTickerMenu ?? (_traderTickerMenu = new RelayCommand(x => LaunchTraderTicker(x))); }
         }
         public RelayCommand DigitalClockMenu
         {
-            get { return 쌣슨 ?? (쌣슨 = new RelayCommand(x => loadDigitalClock(x))); }
+            get { return _digitalClockMenu ?? (_digitalClockMenu = new RelayCommand(x => loadDigitalClock(x))); }
         }
         public RelayCommand TradeLimits
         {
             get
             {
-                return 쌣쌃 ?? (쌣쌃 = new RelayCommand(x => TradeLimitsMenu_Click(x)));
+                return _tradeLimits ?? (_tradeLimits = new RelayCommand(x => TradeLimitsMenu_Click(x)));
             }
         }
         public RelayCommand OpenLockScreenWindowClick
         {
             get
             {
-                return 쌣쌆 ?? (쌣쌆 = new RelayCommand(x => OpenLockScreenMenu_Click(x)));
+                return _openLockScreenWindowClick ?? (_openLockScreenWindowClick = new RelayCommand(x => OpenLockScreenMenu_Click(x)));
             }
         }
         /// <summary>
@@ -367,14 +367,14 @@ namespace CommonFrontEnd.ViewModel
         {
             get
             {
-                return 쌣싏 ?? (쌣싏 = new RelayCommand<CancelEventArgs>(Window_Closing_Event));
+                return _window_Closing ?? (_window_Closing = new RelayCommand<CancelEventArgs>(Window_Closing_Event));
             }
         }
         public RelayCommand CloseWindowsOnEscape
         {
             get
             {
-                return 쌣싙 ?? (쌣싙 = new RelayCommand(CloseWindowsOnEscape_Click));
+                return _closeWindowsOnEscape ?? (_closeWindowsOnEscape = new RelayCommand(CloseWindowsOnEscape_Click));
             }
         }
 
@@ -382,14 +382,14 @@ namespace CommonFrontEnd.ViewModel
         {
             get
             {
-                return 쌣쌞 ?? (쌣쌞 = new RelayCommand(x => DownMenu_Click(x)));
+                return _downMenu ?? (_downMenu = new RelayCommand(x => DownMenu_Click(x)));
             }
         }
         public RelayCommand UpMenu
         {
             get
             {
-                return 쌣싆 ?? (쌣싆 = new RelayCommand(x => UpMenu_Click(x)));
+                return _upMenu ?? (_upMenu = new RelayCommand(x => UpMenu_Click(x)));
             }
         }
 
@@ -397,16 +397,16 @@ namespace CommonFrontEnd.ViewModel
         {
             get
             {
-                return 쌣싪 ?? (쌣싪 = new RelayCommand(x => BowTradeLimitMarginMenu_Click(x)));
+                return _bowTradeLimitMargin ?? (_bowTradeLimitMargin = new RelayCommand(x => BowTradeLimitMarginMenu_Click(x)));
             }
         }
         public RelayCommand AllocationReportForParentBatch1
         {
-            get { return 쌣쌗 ?? (쌣쌗 = new RelayCommand(AllocationReport_ForParentBatch1_Click)); }
+            get { return _allocationReportForParentBatch1 ?? (_allocationReportForParentBatch1 = new RelayCommand(AllocationReport_ForParentBatch1_Click)); }
         }
         public RelayCommand ExecutionReportForParentBatch1
         {
-            get { return 쌣싇 ?? (쌣싇 = new RelayCommand(ExecutionReport_ForParentBatch1_Click)); }
+            get { return _executionReportForParentBatch1 ?? (_executionReportForParentBatch1 = new RelayCommand(ExecutionReport_ForParentBatch1_Click)); }
         }
 
         /// <summary>

@@ -339,7 +339,7 @@ namespace CommonFrontEnd.ViewModel
 
         public RelayCommand InstructionAcknowledementCommand
         {
-            get { return 슾싺 ?? (슾싺 = new RelayCommand(i => InstructionAcknowledementScreen())); }
+            get { return _instructionAcknowledementCommand ?? (_instructionAcknowledementCommand = new RelayCommand(i => InstructionAcknowledementScreen())); }
         }
 
 
@@ -347,7 +347,7 @@ namespace CommonFrontEnd.ViewModel
         {
             get
             {
-                return 슾싋 ?? (슾싋 = new RelayCommand(i => InstructionScreen()));
+                return _instructionCommand ?? (_instructionCommand = new RelayCommand(i => InstructionScreen()));
             }
         }
         public void InstructionScreen()
@@ -424,11 +424,11 @@ namespace CommonFrontEnd.ViewModel
 
         public RelayCommand CreateDealerTraderCommand
         {
-            get { return 슾싨 ?? (슾싨 = new RelayCommand(i => CreateDealerTrader(_hotKey))); }
+            get { return _createDealerTraderCommand ?? (_createDealerTraderCommand = new RelayCommand(i => CreateDealerTrader(_hotKey))); }
         }
         public RelayCommand AllDealerTraderCommand
         {
-            get { return 슾싻 ?? (슾싻 = new RelayCommand(i => AllDealerTrader(_hotKey))); }
+            get { return _allDealerTraderCommand ?? (_allDealerTraderCommand = new RelayCommand(i => AllDealerTrader(_hotKey))); }
         }
         /// <summary>
         /// Institution terminals get the all-traders list and other terminals get the all-dealers
@@ -496,7 +496,7 @@ namespace CommonFrontEnd.ViewModel
         }
         public RelayCommand AdminRegistration
         {
-            get { return 슾쌡 ?? (슾쌡 = new RelayCommand(i => AdminRegistrationclick(_hotKey))); }
+            get { return _adminRegistration ?? (_adminRegistration = new RelayCommand(i => AdminRegistrationclick(_hotKey))); }
         }
         /// <summary>
         /// Opens the dealer/trader registration form set up for the administrator's own record. If
@@ -698,7 +698,7 @@ namespace CommonFrontEnd.ViewModel
 
         public RelayCommand AdminDealerPasswordResetCommand
         {
-            get { return 슾싶 ?? (슾싶 = new RelayCommand(x => AdminDealerPasswordReset(_hotKey))); }
+            get { return _adminDealerPasswordResetCommand ?? (_adminDealerPasswordResetCommand = new RelayCommand(x => AdminDealerPasswordReset(_hotKey))); }
         }
 
         public void AdminDealerPasswordReset(HotKey _hotKey)
@@ -732,12 +732,12 @@ namespace CommonFrontEnd.ViewModel
 
         public RelayCommand DealerTraderCommand
         {
-            get { return 슾슫 ?? (슾슫 = new RelayCommand(i => DealerTraderScreen())); }
+            get { return _dealerTraderCommand ?? (_dealerTraderCommand = new RelayCommand(i => DealerTraderScreen())); }
         }
 
         public RelayCommand AllDealerTraderview
         {
-            get { return 슾슯 ?? (슾슯 = new RelayCommand(i => AllDealerTrader(_hotKey))); }
+            get { return _allDealerTraderview ?? (_allDealerTraderview = new RelayCommand(i => AllDealerTrader(_hotKey))); }
         }
         #endregion
 

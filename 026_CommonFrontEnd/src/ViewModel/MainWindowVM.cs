@@ -49,8 +49,8 @@ namespace CommonFrontEnd.ViewModel
         public static string CurrentThemeName;
         public static bool IsMarketRequestCompleted
         {
-            get { return 싥슲; }
-            set { 싥슲 = value; }
+            get { return _isMarketRequestCompleted; }
+            set { _isMarketRequestCompleted = value; }
         }
         /// <summary>
         /// 5242880 bytes = 5 * 1024 * 1024, the 5MB cap on file size.
@@ -64,14 +64,14 @@ namespace CommonFrontEnd.ViewModel
 
         public static bool isReqSendingContinue
         {
-            get { return 싥쌙; }
-            set { 싥쌙 = value; }
+            get { return _isReqSendingContinue; }
+            set { _isReqSendingContinue = value; }
         }
 
         public static bool IsActiveDealer
         {
-            get { return 싥싚; }
-            set { 싥싚 = value; }
+            get { return _isActiveDealer; }
+            set { _isActiveDealer = value; }
         }
         /// <summary>
         /// Static delegates stay null until some window subscribes, so callers have to null-check
@@ -137,10 +137,10 @@ namespace CommonFrontEnd.ViewModel
         public static ObservableCollection<InstitutionalPOEModel> InstitutionOrderCollection
         {
             get
-            { return 싥싖; }
+            { return _institutionOrderCollection; }
             set
             {
-                싥싖 = value;
+                _institutionOrderCollection = value;
                 Notify(nameof(InstitutionOrderCollection));
             }
         }
@@ -211,19 +211,19 @@ namespace CommonFrontEnd.ViewModel
         /// </summary>
         public static string TradeTickerTextPrv
         {
-            get { return 싥슽; }
+            get { return _tradeTickerTextPrv; }
             set
             {
-                싥슽 = value;
+                _tradeTickerTextPrv = value;
                 Notify(nameof(TradeTickerTextPrv));
             }
         }
         public static string TradeTickerTextNext
         {
-            get { return 싥쌘; }
+            get { return _tradeTickerTextNext; }
             set
             {
-                싥쌘 = value;
+                _tradeTickerTextNext = value;
                 Notify(nameof(TradeTickerTextNext));
             }
         }
@@ -250,20 +250,20 @@ namespace CommonFrontEnd.ViewModel
         /// </summary>
         public static string separatorVisibility
         {
-            get { return 싥쌔; }
+            get { return _separatorVisibility; }
             set
             {
-                싥쌔 = value;
+                _separatorVisibility = value;
                 Notify(nameof(separatorVisibility));
             }
         }
         public static string Prev
         {
             get
-            { return 싥슧; }
+            { return _prev; }
             set
             {
-                싥슧 = value;
+                _prev = value;
                 Notify(nameof(Prev));
             }
         }
@@ -271,10 +271,10 @@ namespace CommonFrontEnd.ViewModel
         public static string Next
         {
             get
-            { return 싥싐; }
+            { return _next; }
             set
             {
-                싥싐 = value;
+                _next = value;
                 Notify(nameof(Next));
             }
         }
@@ -282,10 +282,10 @@ namespace CommonFrontEnd.ViewModel
         public static string BackGroundColor
         {
             get
-            { return 싥쌈; }
+            { return _backGroundColor; }
             set
             {
-                싥쌈 = value;
+                _backGroundColor = value;
                 Notify(nameof(BackGroundColor));
             }
         }
@@ -340,10 +340,10 @@ namespace CommonFrontEnd.ViewModel
 
         public static string traderpassvisi
         {
-            get { return 쌐쌢; }
+            get { return _traderpassvisi; }
             set
             {
-                쌐쌢 = value;
+                _traderpassvisi = value;
                 Notify(nameof(traderpassvisi));
             }
         }
@@ -441,10 +441,10 @@ namespace CommonFrontEnd.ViewModel
         }
         public static string adminmenuvisi
         {
-            get { return 쌐슴; }
+            get { return _adminmenuvisi; }
             set
             {
-                쌐슴 = value;
+                _adminmenuvisi = value;
                 Notify(nameof(adminmenuvisi));
             }
         }
@@ -455,10 +455,10 @@ namespace CommonFrontEnd.ViewModel
         public static string MenuVisibilityAfterTraderLogin
         {
             get
-            { return 쌐쌜; }
+            { return _menuVisibilityAfterTraderLogin; }
             set
             {
-                쌐쌜 = value;
+                _menuVisibilityAfterTraderLogin = value;
                 Notify(nameof(MenuVisibilityAfterTraderLogin));
             }
         }
@@ -599,10 +599,10 @@ namespace CommonFrontEnd.ViewModel
         /// </summary>
         public static bool BrokerEmpanelmentRight
         {
-            get { return 쌐싗; }
+            get { return _brokerEmpanelmentRight; }
             set
             {
-                쌐싗 = value;
+                _brokerEmpanelmentRight = value;
                 Notify(nameof(BrokerEmpanelmentRight));
             }
         }
@@ -612,10 +612,10 @@ namespace CommonFrontEnd.ViewModel
         /// </summary>
         public static bool AdminDealerPasswordResetIsenabled
         {
-            get { return 쌐싮; }
+            get { return _adminDealerPasswordResetIsenabled; }
             set
             {
-                쌐싮 = value;
+                _adminDealerPasswordResetIsenabled = value;
                 Notify(nameof(AdminDealerPasswordResetIsenabled));
             }
         }
@@ -623,10 +623,10 @@ namespace CommonFrontEnd.ViewModel
         public static bool DealerAddUpdateRight
         {
             get
-            { return 쌐쌛; }
+            { return _dealerAddUpdateRight; }
             set
             {
-                쌐쌛 = value;
+                _dealerAddUpdateRight = value;
                 Notify(nameof(DealerAddUpdateRight));
             }
         }
@@ -637,20 +637,20 @@ namespace CommonFrontEnd.ViewModel
         public static bool ParentSplitInstrcutionRight
         {
             get
-            { return 쌐싂; }
+            { return _parentSplitInstrcutionRight; }
             set
             {
-                쌐싂 = value;
+                _parentSplitInstrcutionRight = value;
                 Notify(nameof(ParentSplitInstrcutionRight));
             }
         }
 
         public static bool InstructionReportRight
         {
-            get { return 쌐쌒; }
+            get { return _instructionReportRight; }
             set
             {
-                쌐쌒 = value;
+                _instructionReportRight = value;
                 Notify(nameof(InstructionReportRight));
             }
         }
@@ -658,10 +658,10 @@ namespace CommonFrontEnd.ViewModel
         public static bool ViewTransactionRights
         {
             get
-            { return 쌐식; }
+            { return _viewTransactionRights; }
             set
             {
-                쌐식 = value;
+                _viewTransactionRights = value;
                 Notify(nameof(ViewTransactionRights));
             }
         }
@@ -669,19 +669,19 @@ namespace CommonFrontEnd.ViewModel
         public static bool InstructionLimitManagementRights
         {
             get
-            { return 쌐싣; }
+            { return _instructionLimitManagementRights; }
             set
             {
-                쌐싣 = value;
+                _instructionLimitManagementRights = value;
                 Notify(nameof(InstructionLimitManagementRights));
             }
         }
         public static bool AllDealerTraderRights
         {
-            get { return 쌐싈; }
+            get { return _allDealerTraderRights; }
             set
             {
-                쌐싈 = value;
+                _allDealerTraderRights = value;
                 Notify(nameof(AllDealerTraderRights));
             }
         }
@@ -689,10 +689,10 @@ namespace CommonFrontEnd.ViewModel
         public static bool INSTFileSettingsRight
         {
             get
-            { return 쌐실; }
+            { return _instFileSettingsRight; }
             set
             {
-                쌐실 = value;
+                _instFileSettingsRight = value;
                 Notify(nameof(INSTFileSettingsRight));
             }
         }
@@ -700,10 +700,10 @@ namespace CommonFrontEnd.ViewModel
         public static bool OtherTerminalPositionRight
         {
             get
-            { return 쌐싩; }
+            { return _otherTerminalPositionRight; }
             set
             {
-                쌐싩 = value;
+                _otherTerminalPositionRight = value;
                 Notify(nameof(OtherTerminalPositionRight));
             }
         }
@@ -711,10 +711,10 @@ namespace CommonFrontEnd.ViewModel
         public static bool BrokerLimitRight
         {
             get
-            { return 쌐싘; }
+            { return _brokerLimitRight; }
             set
             {
-                쌐싘 = value;
+                _brokerLimitRight = value;
                 Notify(nameof(BrokerLimitRight));
             }
         }
@@ -722,10 +722,10 @@ namespace CommonFrontEnd.ViewModel
         public static bool ViewMapBrokerRight
         {
             get
-            { return 쌐슺; }
+            { return _viewMapBrokerRight; }
             set
             {
-                쌐슺 = value;
+                _viewMapBrokerRight = value;
                 Notify(nameof(ViewMapBrokerRight));
             }
         }
@@ -733,10 +733,10 @@ namespace CommonFrontEnd.ViewModel
         public static bool ViewAllBrokersRight
         {
             get
-            { return 쌐쌁; }
+            { return _viewAllBrokersRight; }
             set
             {
-                쌐쌁 = value;
+                _viewAllBrokersRight = value;
                 Notify(nameof(ViewAllBrokersRight));
             }
         }
@@ -748,20 +748,20 @@ namespace CommonFrontEnd.ViewModel
         public static string FixedSensexTxtBlock
         {
             get
-            { return 쌐싊; }
+            { return _fixedSensexTxtBlock; }
             set
             {
-                쌐싊 = value;
+                _fixedSensexTxtBlock = value;
                 Notify(nameof(FixedSensexTxtBlock));
             }
         }
         public static string FixedSensexCloseTxtBlock
         {
             get
-            { return 쌐심; }
+            { return _fixedSensexCloseTxtBlock; }
             set
             {
-                쌐심 = value;
+                _fixedSensexCloseTxtBlock = value;
                 Notify(nameof(FixedSensexCloseTxtBlock));
             }
         }
@@ -769,10 +769,10 @@ namespace CommonFrontEnd.ViewModel
         public static string FixedBankexCloseTxtBlock
         {
             get
-            { return 쌐싽; }
+            { return _fixedBankexCloseTxtBlock; }
             set
             {
-                쌐싽 = value;
+                _fixedBankexCloseTxtBlock = value;
                 Notify(nameof(FixedBankexCloseTxtBlock));
             }
         }

@@ -190,11 +190,11 @@ namespace CommonFrontEnd.ViewModel.Institution
         {
             get
             {
-                return 쌔싽;
+                return _addSubMenuProfile_HL;
             }
             set
             {
-                쌔싽 = value;
+                _addSubMenuProfile_HL = value;
                 NotifyPropertyChanged(CommonCaptions.AddSubMenuProfile_HL);
             }
         }

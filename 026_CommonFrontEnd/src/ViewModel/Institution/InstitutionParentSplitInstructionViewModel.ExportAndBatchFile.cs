@@ -36,12 +36,12 @@ namespace CommonFrontEnd.ViewModel.Institution
         {
             get
             {
-                return 쌔쌃;
+                return _viewSuccessCollection;
             }
 
             set
             {
-                쌔쌃 = value;
+                _viewSuccessCollection = value;
                 NotifyPropertyChanged("ViewSuccessCollection");
             }
         }

@@ -10,16 +10,16 @@ namespace CommonFrontEnd.ViewModel.Institution
     public partial class InstitutionParentSplitInstructionViewModel
     {
         // Backing fields of the visibility switches and of the bound lists.
-        private static bool 슩슲;
-        private static bool 슩싑;
-        private static bool 슩싾;
-        private static bool 슩쌓;
-        private static bool 슩쌖;
-        private static string 슩쌑;
-        private bool 쌔싆;
-        private bool 쌔싪;
-        private ObservableCollection<string> 쌔싽;
-        private List<BrokerEmpanelmentModel> 쌔쌃;
+        private static bool _buttonBulkChangeVisibility;
+        private static bool _parentInstructionVisibility;
+        private static bool _buttonSplitVisibility;
+        private static bool _splitVisibility;
+        private static bool _parentUploadVisibility;
+        private static string _buttonSFTPInParentInstructionVisibility;
+        private bool _isParentInfoEnabled;
+        private bool _isSplitInfoEnabled;
+        private ObservableCollection<string> _addSubMenuProfile_HL;
+        private List<BrokerEmpanelmentModel> _viewSuccessCollection;
 
         // The four detail columns of the institution error log (CommonFunctions.WriteIntoInstitueErrorLogFile).
         private string 슩싷;

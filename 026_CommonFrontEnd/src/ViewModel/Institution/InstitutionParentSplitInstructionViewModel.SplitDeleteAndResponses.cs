@@ -479,10 +479,10 @@ namespace CommonFrontEnd.ViewModel.Institution
         }
         public bool IsParentInfoEnabled
         {
-            get { return 쌔싆; }
+            get { return _isParentInfoEnabled; }
             set
             {
-                쌔싆 = value;
+                _isParentInfoEnabled = value;
                 NotifyPropertyChanged("IsParentInfoEnabled");
             }
         }
@@ -556,10 +556,10 @@ namespace CommonFrontEnd.ViewModel.Institution
         }
         public bool IsSplitInfoEnabled
         {
-            get { return 쌔싪; }
+            get { return _isSplitInfoEnabled; }
             set
             {
-                쌔싪 = value;
+                _isSplitInfoEnabled = value;
                 NotifyPropertyChanged("IsSplitInfoEnabled");
             }
         }

@@ -486,11 +486,11 @@ namespace CommonFrontEnd.ViewModel.Institution
         {
             get
             {
-                return 슩쌑;
+                return _buttonSFTPInParentInstructionVisibility;
             }
             set
             {
-                슩쌑 = value;
+                _buttonSFTPInParentInstructionVisibility = value;
                 NotifyStaticPropertyChanged(nameof(ButtonSFTPInParentInstructionVisibility));
             }
         }
@@ -510,11 +510,11 @@ namespace CommonFrontEnd.ViewModel.Institution
         {
             get
             {
-                return 슩싑;
+                return _parentInstructionVisibility;
             }
             set
             {
-                슩싑 = value;
+                _parentInstructionVisibility = value;
                 NotifyStaticPropertyChanged(nameof(ParentInstructionVisibility));
             }
         }
@@ -558,11 +558,11 @@ namespace CommonFrontEnd.ViewModel.Institution
         {
             get
             {
-                return 슩쌖;
+                return _parentUploadVisibility;
             }
             set
             {
-                슩쌖 = value;
+                _parentUploadVisibility = value;
                 NotifyStaticPropertyChanged(nameof(ParentUploadVisibility));
             }
         }
@@ -570,11 +570,11 @@ namespace CommonFrontEnd.ViewModel.Institution
         {
             get
             {
-                return 슩쌓;
+                return _splitVisibility;
             }
             set
             {
-                슩쌓 = value;
+                _splitVisibility = value;
                 NotifyStaticPropertyChanged(nameof(SplitVisibility));
             }
         }
@@ -594,11 +594,11 @@ namespace CommonFrontEnd.ViewModel.Institution
         {
             get
             {
-                return 슩싾;
+                return _buttonSplitVisibility;
             }
             set
             {
-                슩싾 = value;
+                _buttonSplitVisibility = value;
                 NotifyStaticPropertyChanged(nameof(ButtonSplitVisibility));
             }
         }
@@ -606,11 +606,11 @@ namespace CommonFrontEnd.ViewModel.Institution
         {
             get
             {
-                return 슩슲;
+                return _buttonBulkChangeVisibility;
             }
             set
             {
-                슩슲 = value;
+                _buttonBulkChangeVisibility = value;
                 NotifyStaticPropertyChanged(nameof(ButtonBulkChangeVisibility));
             }
         }

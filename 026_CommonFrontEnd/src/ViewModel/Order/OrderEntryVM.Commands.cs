@@ -22,61 +22,61 @@ namespace CommonFrontEnd.ViewModel.Order
         /// Each command is created on first access and the same instance is returned afterwards, so
         /// bindings always see one stable object.
         /// </summary>
-        private CommonFrontEnd.Common.RelayCommand 싢쌊;
+        private CommonFrontEnd.Common.RelayCommand _rateKeyCommand;
         public CommonFrontEnd.Common.RelayCommand RateKeyCommand
         {
             get
             {
-                return 싢쌊 ?? (싢쌊 = new CommonFrontEnd.Common.RelayCommand(쌄));
+                return _rateKeyCommand ?? (_rateKeyCommand = new CommonFrontEnd.Common.RelayCommand(쌄));
             }
         }
 
-        private CommonFrontEnd.Common.RelayCommand 싢쌌;
+        private CommonFrontEnd.Common.RelayCommand _qtyKeyCommand;
         public CommonFrontEnd.Common.RelayCommand QtyKeyCommand
         {
             get
             {
-                return 싢쌌 ?? (싢쌌 = new CommonFrontEnd.Common.RelayCommand(싴));
+                return _qtyKeyCommand ?? (_qtyKeyCommand = new CommonFrontEnd.Common.RelayCommand(싴));
             }
         }
 
-        private CommonFrontEnd.Common.RelayCommand 싢쌍;
+        private CommonFrontEnd.Common.RelayCommand _buyKeyCommand;
 
         public CommonFrontEnd.Common.RelayCommand BuyKeyCommand
         {
             get
             {
-                return 싢쌍 ?? (싢쌍 = new CommonFrontEnd.Common.RelayCommand(싦));
+                return _buyKeyCommand ?? (_buyKeyCommand = new CommonFrontEnd.Common.RelayCommand(싦));
             }
         }
 
-        private CommonFrontEnd.Common.RelayCommand 싢싼;
+        private CommonFrontEnd.Common.RelayCommand _sellKeyCommand;
 
         public CommonFrontEnd.Common.RelayCommand SellKeyCommand
         {
             get
             {
-                return 싢싼 ?? (싢싼 = new CommonFrontEnd.Common.RelayCommand(싃));
+                return _sellKeyCommand ?? (_sellKeyCommand = new CommonFrontEnd.Common.RelayCommand(싃));
             }
         }
 
-        private CommonFrontEnd.Common.RelayCommand 싢스;
+        private CommonFrontEnd.Common.RelayCommand _info;
 
         public CommonFrontEnd.Common.RelayCommand Info
         {
             get
             {
-                return 싢스 ?? (싢스 = new CommonFrontEnd.Common.RelayCommand(싯));
+                return _info ?? (_info = new CommonFrontEnd.Common.RelayCommand(싯));
             }
         }
 
-        private CommonFrontEnd.Common.RelayCommand 싢슸;
+        private CommonFrontEnd.Common.RelayCommand _buyWindow;
 
         public CommonFrontEnd.Common.RelayCommand BuyWindow
         {
             get
             {
-                return 싢슸 ?? (싢슸 = new CommonFrontEnd.Common.RelayCommand(싗));
+                return _buyWindow ?? (_buyWindow = new CommonFrontEnd.Common.RelayCommand(싗));
             }
         }
 
@@ -84,17 +84,17 @@ namespace CommonFrontEnd.ViewModel.Order
         /// This field is static, so its value is shared by every instance of this view model.
         /// </summary>
         public static decimal 쌖쌢;
-        private string 쌖싧;
-        private string 쌖슻;
-        private string 쌖싉;
-        private int 쌖싡;
+        private string _lblAsstValue;
+        private string _revealedQtyLot;
+        private string _totalQtyLot;
+        private int _width;
         private long 쌖쌜;
-        internal string 쌖싯;
-        private System.ComponentModel.BindingList<string> 쌖슺;
-        private System.Collections.Generic.List<string> 쌖쌁;
-        private System.Collections.Generic.List<long> 쌖싊;
-        private System.Collections.Generic.List<string> 쌖심;
-        private System.Collections.Generic.List<string> 쌖싽;
+        internal string _buySellInd;
+        private System.ComponentModel.BindingList<string> _scripSegmentLst;
+        private System.Collections.Generic.List<string> _exchange;
+        private System.Collections.Generic.List<long> _scripCodeLst;
+        private System.Collections.Generic.List<string> _orderTypeList;
+        private System.Collections.Generic.List<string> _scripSymLst;
         private System.Collections.Generic.List<string> 쌖슮;
         private string 쌖쌕;
         /// <summary>
@@ -269,66 +269,66 @@ namespace CommonFrontEnd.ViewModel.Order
         /// </summary>
         public static Action<BroadcastReceiver.ScripDetails> 쌓싨;
 
-        private int 쌓싻;
-        private int 쌓쌡;
-        private int 쌓싶;
-        private int 쌓슫;
-        private int 쌓슯;
-        private int 쌓쌉;
-        private int 쌓싍;
-        private int 쌓싸;
-        private int 쌓쌝;
-        private int 쌓쌇;
-        private int 쌓슿;
-        private int 쌓쌎;
-        private int 쌓싷;
-        private int 쌓승;
-        private int 쌓쌂;
-        private int 쌓싞;
-        private int 쌓싵;
-        private int 쌓싲;
-        private int 쌓싄;
-        private int 쌓쌏;
-        private int 쌓싥;
-        private int 쌓쌐;
-        private int 쌓슾;
-        private int 쌓쌣;
-        private int 쌓싔;
-        private int 쌓슼;
-        private int 쌓슷;
-        private int 쌓쌊;
-        private int 쌓쌌;
-        private int 쌓쌍;
-        private int 쌓싼;
-        private int 쌓스;
-        private int 쌓슸;
-        private int 쌓쌟;
-        private int 쌓싌;
-        private int 쌓싫;
-        private int 쌓십;
-        private int 쌓싹;
-        private int 쌓쌑;
-        private int 쌓슰;
-        private int 쌓싑;
+        private int _bowCheckTabIndex;
+        private int _ddlSegmentTypeTabIndex;
+        private int _ocoBtnLimitTabIndex;
+        private int _slLimitBtnTabIndex;
+        private int _slMktBtnTabIndex;
+        private int _equityScripIDTabIndex;
+        private int _equityScripCdTabIndex;
+        private int _grpBuySellTabIndex;
+        private int _rdoBuyTabIndex;
+        private int _rdoSellTabIndex;
+        private int _txtTotalLotTabIndex;
+        private int _txtRevealedQtyTabIndex;
+        private int _txtRateTabIndex;
+        private int _retTabIndex;
+        private int _chkShortClientTabIndex;
+        private int _drpdwnShortClientTabIndex;
+        private int _drpdwnBOWShortClientTabIndex;
+        private int _drpdwnClientTypeTabIndex;
+        private int _txtClientNameTabIndex;
+        private int _ocoCheckTabIndex;
+        private int _txtOCOTriggerRateTabIndex;
+        private int _btnRefreshTabIndex;
+        private int _btnLimitTabIndex;
+        private int _btnMarketTabIndex;
+        private int _btnBlockDealTabIndex;
+        private int _txtMktProfitPercentageTabIndex;
+        private int _chkEnblRevQtyTabIndex;
+        private int _chkBox5LTabIndex;
+        private int _myProperty;
+        private int _btnSearchCorpActionTabIndex;
+        private int _btnOrderSliceCalcTabIndex;
+        private int _derScripIdTabIndex;
+        private int _derivcodeTabIndex;
+        private int _txtParticipantCodeTabIndex;
+        private int _btnDerChainTabIndex;
+        private int _cbInstrumentTypeTabIndex;
+        private int _cbUnderLyingAssetTabIndex;
+        private int _cbExpiryTabIndex;
+        private int _cbStrikePriceTabIndex;
+        private int _btnBondCalcTabIndex;
+        private int _txtMessageTabIndex;
 
         public CommonFrontEnd.Common.RelayCommand LimitSubmitButton
         {
             get
             {
-                return 싢쌟 ?? (싢쌟 = new CommonFrontEnd.Common.RelayCommand(싮));
+                return _limitSubmitButton ?? (_limitSubmitButton = new CommonFrontEnd.Common.RelayCommand(싮));
             }
         }
 
-        private CommonFrontEnd.Common.RelayCommand 싢쌟;
+        private CommonFrontEnd.Common.RelayCommand _limitSubmitButton;
 
-        private CommonFrontEnd.Common.RelayCommand 싢싌;
+        private CommonFrontEnd.Common.RelayCommand _slOcoCheck;
 
-        private CommonFrontEnd.Common.RelayCommand 싢싫;
+        private CommonFrontEnd.Common.RelayCommand _ocoLimitSubmitButton;
         public CommonFrontEnd.Common.RelayCommand SLOCOCheck
         {
             get
             {
-                return 싢싌 ?? (싢싌 = new CommonFrontEnd.Common.RelayCommand(쌛));
+                return _slOcoCheck ?? (_slOcoCheck = new CommonFrontEnd.Common.RelayCommand(쌛));
             }
         }
 
@@ -336,204 +336,204 @@ namespace CommonFrontEnd.ViewModel.Order
         {
             get
             {
-                return 싢싫 ?? (싢싫 = new CommonFrontEnd.Common.RelayCommand(싂));
+                return _ocoLimitSubmitButton ?? (_ocoLimitSubmitButton = new CommonFrontEnd.Common.RelayCommand(싂));
             }
         }
 
-        private CommonFrontEnd.Common.RelayCommand 싢십;
+        private CommonFrontEnd.Common.RelayCommand _slLimitSubmitButton;
         public CommonFrontEnd.Common.RelayCommand SLLimitSubmitButton
         {
             get
             {
-                return 싢십 ?? (싢십 = new CommonFrontEnd.Common.RelayCommand(쌒));
+                return _slLimitSubmitButton ?? (_slLimitSubmitButton = new CommonFrontEnd.Common.RelayCommand(쌒));
             }
         }
 
-        private CommonFrontEnd.Common.RelayCommand 싢싹;
+        private CommonFrontEnd.Common.RelayCommand _slMarketSubmitButton;
         public CommonFrontEnd.Common.RelayCommand SLMarketSubmitButton
         {
             get
             {
-                return 싢싹 ?? (싢싹 = new CommonFrontEnd.Common.RelayCommand(식));
+                return _slMarketSubmitButton ?? (_slMarketSubmitButton = new CommonFrontEnd.Common.RelayCommand(식));
             }
         }
 
-        private CommonFrontEnd.Common.RelayCommand 싢쌑;
+        private CommonFrontEnd.Common.RelayCommand _refreshBtnClick;
 
         public CommonFrontEnd.Common.RelayCommand RefreshBtnClick
         {
             get
             {
-                return 싢쌑 ?? (싢쌑 = new CommonFrontEnd.Common.RelayCommand(싣));
+                return _refreshBtnClick ?? (_refreshBtnClick = new CommonFrontEnd.Common.RelayCommand(싣));
             }
         }
 
-        private CommonFrontEnd.Common.RelayCommand 싢슰;
+        private CommonFrontEnd.Common.RelayCommand _marketSubmitButton;
 
         public CommonFrontEnd.Common.RelayCommand MarketSubmitButton
         {
             get
             {
-                return 싢슰 ?? (싢슰 = new CommonFrontEnd.Common.RelayCommand(싈));
+                return _marketSubmitButton ?? (_marketSubmitButton = new CommonFrontEnd.Common.RelayCommand(싈));
             }
         }
 
-        private CommonFrontEnd.Common.RelayCommand 싢싑;
+        private CommonFrontEnd.Common.RelayCommand _blockDealSubmitButton;
 
         public CommonFrontEnd.Common.RelayCommand BlockDealSubmitButton
         {
             get
             {
-                return 싢싑 ?? (싢싑 = new CommonFrontEnd.Common.RelayCommand(실));
+                return _blockDealSubmitButton ?? (_blockDealSubmitButton = new CommonFrontEnd.Common.RelayCommand(실));
             }
         }
 
-        private CommonFrontEnd.Common.RelayCommand 싢싓;
+        private CommonFrontEnd.Common.RelayCommand _swiftOrderEntry;
 
         public CommonFrontEnd.Common.RelayCommand SwiftOrderEntry
         {
             get
             {
-                return 싢싓 ?? (싢싓 = new CommonFrontEnd.Common.RelayCommand(싩));
+                return _swiftOrderEntry ?? (_swiftOrderEntry = new CommonFrontEnd.Common.RelayCommand(싩));
             }
         }
 
-        private CommonFrontEnd.Common.RelayCommand 싢싒;
+        private CommonFrontEnd.Common.RelayCommand _blockDealInfo;
 
         public CommonFrontEnd.Common.RelayCommand BlockDealInfo
         {
             get
             {
-                return 싢싒 ?? (싢싒 = new CommonFrontEnd.Common.RelayCommand(싘));
+                return _blockDealInfo ?? (_blockDealInfo = new CommonFrontEnd.Common.RelayCommand(싘));
             }
         }
 
-        private CommonFrontEnd.Common.RelayCommand 싢싢;
+        private CommonFrontEnd.Common.RelayCommand _scripSegmentSelectionChanged;
 
         public CommonFrontEnd.Common.RelayCommand ScripSegmentSelectionChanged
         {
             get
             {
-                return 싢싢 ?? (싢싢 = new CommonFrontEnd.Common.RelayCommand(슺));
+                return _scripSegmentSelectionChanged ?? (_scripSegmentSelectionChanged = new CommonFrontEnd.Common.RelayCommand(슺));
             }
         }
 
-        private CommonFrontEnd.Common.RelayCommand 싢쌖;
+        private CommonFrontEnd.Common.RelayCommand _scripCodeSelectionChanged;
         public CommonFrontEnd.Common.RelayCommand ScripCodeSelectionChanged
         {
             get
             {
-                return 싢쌖 ?? (싢쌖 = new CommonFrontEnd.Common.RelayCommand(쌁));
+                return _scripCodeSelectionChanged ?? (_scripCodeSelectionChanged = new CommonFrontEnd.Common.RelayCommand(쌁));
             }
         }
 
-        CommonFrontEnd.Common.RelayCommand 싢쌓;
+        CommonFrontEnd.Common.RelayCommand _closeWindowsOnEscape;
         public CommonFrontEnd.Common.RelayCommand CloseWindowsOnEscape
         {
             get
             {
                 // Escape handling is delegated to the shared CommonFunctions handler rather than
                 // to a method of this view model.
-                return 싢쌓 ?? (싢쌓 = new CommonFrontEnd.Common.RelayCommand(CommonFrontEnd.Common.CommonFunctions.CloseWindowsOnEscape));
+                return _closeWindowsOnEscape ?? (_closeWindowsOnEscape = new CommonFrontEnd.Common.RelayCommand(CommonFrontEnd.Common.CommonFunctions.CloseWindowsOnEscape));
             }
         }
 
-        private CommonFrontEnd.Common.RelayCommand 싢습;
+        private CommonFrontEnd.Common.RelayCommand _shortClientIDTextChanged;
 
         public CommonFrontEnd.Common.RelayCommand ShortClientIDTextChanged
         {
             get
             {
-                return 싢습 ?? (싢습 = new CommonFrontEnd.Common.RelayCommand(싊));
+                return _shortClientIDTextChanged ?? (_shortClientIDTextChanged = new CommonFrontEnd.Common.RelayCommand(싊));
             }
         }
 
-        private CommonFrontEnd.Common.RelayCommand 쌓싓;
-        private bool 쌓싒;
-        private System.ComponentModel.BindingList<string> 쌓싢;
-        private string 쌓쌖;
-        private int 쌓쌓;
-        private int 쌓습;
+        private CommonFrontEnd.Common.RelayCommand _window_Loaded;
+        private bool _weeklySeriesChk;
+        private System.ComponentModel.BindingList<string> _seriesTypeLst;
+        private string _selectedSeriesType;
+        private int _chkWeekSeriesTabIndex;
+        private int _seriesTypeTabIndex;
 
-        CommonFrontEnd.Common.RelayCommand 싢싾;
+        CommonFrontEnd.Common.RelayCommand _shortClientIDSelectionChange;
 
         public CommonFrontEnd.Common.RelayCommand ShortClientIDSelectionChange
         {
             get
             {
-                return 싢싾 ?? (싢싾 = new CommonFrontEnd.Common.RelayCommand(심));
+                return _shortClientIDSelectionChange ?? (_shortClientIDSelectionChange = new CommonFrontEnd.Common.RelayCommand(심));
             }
         }
 
-        private CommonFrontEnd.Common.RelayCommand 싢슲;
+        private CommonFrontEnd.Common.RelayCommand _bowShortClientIDSelectionChange;
         public CommonFrontEnd.Common.RelayCommand BOWShortClientIDSelectionChange
         {
             get
             {
-                return 싢슲 ?? (싢슲 = new CommonFrontEnd.Common.RelayCommand(싽));
+                return _bowShortClientIDSelectionChange ?? (_bowShortClientIDSelectionChange = new CommonFrontEnd.Common.RelayCommand(싽));
             }
         }
 
-        CommonFrontEnd.Common.RelayCommand 싢쌙;
+        CommonFrontEnd.Common.RelayCommand _shortClientIDEquityCheckCMD;
         public CommonFrontEnd.Common.RelayCommand ShortClientIDEquityCheckCMD
         {
             get
             {
-                return 싢쌙 ?? (싢쌙 = new CommonFrontEnd.Common.RelayCommand(슮));
+                return _shortClientIDEquityCheckCMD ?? (_shortClientIDEquityCheckCMD = new CommonFrontEnd.Common.RelayCommand(슮));
             }
         }
 
-        private CommonFrontEnd.Common.RelayCommand 싢싚;
+        private CommonFrontEnd.Common.RelayCommand _shortClientIDDebtCheckCMD;
         public CommonFrontEnd.Common.RelayCommand ShortClientIDDebtCheckCMD
         {
             get
             {
-                return 싢싚 ?? (싢싚 = new CommonFrontEnd.Common.RelayCommand(쌕));
+                return _shortClientIDDebtCheckCMD ?? (_shortClientIDDebtCheckCMD = new CommonFrontEnd.Common.RelayCommand(쌕));
             }
         }
 
-        private CommonFrontEnd.Common.RelayCommand 싢쌠;
+        private CommonFrontEnd.Common.RelayCommand _shortClientIDDERCheckCMD;
         public CommonFrontEnd.Common.RelayCommand ShortClientIDDERCheckCMD
         {
             get
             {
-                return 싢쌠 ?? (싢쌠 = new CommonFrontEnd.Common.RelayCommand(슨));
+                return _shortClientIDDERCheckCMD ?? (_shortClientIDDERCheckCMD = new CommonFrontEnd.Common.RelayCommand(슨));
             }
         }
 
-        private CommonFrontEnd.Common.RelayCommand 싢싖;
+        private CommonFrontEnd.Common.RelayCommand _shortClientIDCURCheckCMD;
         public CommonFrontEnd.Common.RelayCommand ShortClientIDCURCheckCMD
         {
             get
             {
-                return 싢싖 ?? (싢싖 = new CommonFrontEnd.Common.RelayCommand(쌃));
+                return _shortClientIDCURCheckCMD ?? (_shortClientIDCURCheckCMD = new CommonFrontEnd.Common.RelayCommand(쌃));
             }
         }
 
-        private CommonFrontEnd.Common.RelayCommand 싢쌅;
+        private CommonFrontEnd.Common.RelayCommand _shortClientIDCOMCheckCMD;
         public CommonFrontEnd.Common.RelayCommand ShortClientIDCOMCheckCMD
         {
             get
             {
-                return 싢쌅 ?? (싢쌅 = new CommonFrontEnd.Common.RelayCommand(쌆));
+                return _shortClientIDCOMCheckCMD ?? (_shortClientIDCOMCheckCMD = new CommonFrontEnd.Common.RelayCommand(쌆));
             }
         }
 
-        private CommonFrontEnd.Common.RelayCommand 싢싀;
+        private CommonFrontEnd.Common.RelayCommand _shortClientIDEGRCheckCMD;
         public CommonFrontEnd.Common.RelayCommand ShortClientIDEGRCheckCMD
         {
             get
             {
-                return 싢싀 ?? (싢싀 = new CommonFrontEnd.Common.RelayCommand(싏));
+                return _shortClientIDEGRCheckCMD ?? (_shortClientIDEGRCheckCMD = new CommonFrontEnd.Common.RelayCommand(싏));
             }
         }
 
-        private CommonFrontEnd.Common.RelayCommand 싢싛;
+        private CommonFrontEnd.Common.RelayCommand _shortClientIDNseCheckCMD;
         public CommonFrontEnd.Common.RelayCommand ShortClientIDNseCheckCMD
         {
             get
             {
-                return 싢싛 ?? (싢싛 = new CommonFrontEnd.Common.RelayCommand(싙));
+                return _shortClientIDNseCheckCMD ?? (_shortClientIDNseCheckCMD = new CommonFrontEnd.Common.RelayCommand(싙));
             }
         }
 
@@ -542,10 +542,10 @@ namespace CommonFrontEnd.ViewModel.Order
         /// </summary>
         public bool isFiveLacSelected
         {
-            get { return 쌖싗; }
+            get { return _isFiveLacSelected; }
             set
             {
-                쌖싗 = value;
+                _isFiveLacSelected = value;
                 NotifyPropertyChanged("isFiveLacSelected");
                 // The global default is written only when it differs, so the shared setting
                 // changes once per real toggle.
@@ -554,23 +554,23 @@ namespace CommonFrontEnd.ViewModel.Order
             }
         }
 
-        private CommonFrontEnd.Common.RelayCommand<TextCompositionEventArgs> 싢쌀;
+        private CommonFrontEnd.Common.RelayCommand<TextCompositionEventArgs> _eqFiveLachCalculator;
         public CommonFrontEnd.Common.RelayCommand<TextCompositionEventArgs> EqFiveLachCalculator
         {
             get
             {
                 // The text composition handler passes the typed text to the quantity check so the
                 // message updates as the user types.
-                return 싢쌀 ?? (싢쌀 = new CommonFrontEnd.Common.RelayCommand<TextCompositionEventArgs>(e => 슥(e?.Text)));
+                return _eqFiveLachCalculator ?? (_eqFiveLachCalculator = new CommonFrontEnd.Common.RelayCommand<TextCompositionEventArgs>(e => 슥(e?.Text)));
             }
         }
 
-        private CommonFrontEnd.Common.RelayCommand 싢슽;
+        private CommonFrontEnd.Common.RelayCommand _blockScripGroupsClick;
         public CommonFrontEnd.Common.RelayCommand BlockScripGroupsClick
         {
             get
             {
-                return 싢슽 ?? (싢슽 = new CommonFrontEnd.Common.RelayCommand(쌞));
+                return _blockScripGroupsClick ?? (_blockScripGroupsClick = new CommonFrontEnd.Common.RelayCommand(쌞));
             }
         }
 
@@ -617,73 +617,73 @@ namespace CommonFrontEnd.ViewModel.Order
             }
         }
 
-        CommonFrontEnd.Common.RelayCommand 싢쌘;
+        CommonFrontEnd.Common.RelayCommand _loadTabIndex;
         public CommonFrontEnd.Common.RelayCommand LoadTabIndex
         {
             get
             {
-                return 싢쌘 ?? (싢쌘 = new CommonFrontEnd.Common.RelayCommand(싆));
+                return _loadTabIndex ?? (_loadTabIndex = new CommonFrontEnd.Common.RelayCommand(싆));
             }
         }
 
-        private CommonFrontEnd.Common.RelayCommand 싢슩;
+        private CommonFrontEnd.Common.RelayCommand _searchButtonClick;
 
         public CommonFrontEnd.Common.RelayCommand searchButtonClick
         {
             get
             {
-                return 싢슩 ?? (싢슩 = new CommonFrontEnd.Common.RelayCommand(싪));
+                return _searchButtonClick ?? (_searchButtonClick = new CommonFrontEnd.Common.RelayCommand(싪));
             }
         }
 
-        private CommonFrontEnd.Common.RelayCommand 싢쌔;
+        private CommonFrontEnd.Common.RelayCommand _btnDervChainClick;
         public CommonFrontEnd.Common.RelayCommand btnDervChainClick
         {
             get
             {
-                return 싢쌔 ?? (싢쌔 = new CommonFrontEnd.Common.RelayCommand(쌗));
+                return _btnDervChainClick ?? (_btnDervChainClick = new CommonFrontEnd.Common.RelayCommand(쌗));
             }
         }
 
-        private CommonFrontEnd.Common.RelayCommand 싢슧;
+        private CommonFrontEnd.Common.RelayCommand _btnOrderSlicingClick;
 
         public CommonFrontEnd.Common.RelayCommand btnOrderSlicingClick
         {
             get
             {
-                return 싢슧 ?? (싢슧 = new CommonFrontEnd.Common.RelayCommand(싇));
+                return _btnOrderSlicingClick ?? (_btnOrderSlicingClick = new CommonFrontEnd.Common.RelayCommand(싇));
             }
         }
 
-        private CommonFrontEnd.Common.RelayCommand 싢싐;
+        private CommonFrontEnd.Common.RelayCommand _btnBondCalcClick;
 
         public CommonFrontEnd.Common.RelayCommand btnBondCalcClick
         {
             get
             {
-                return 싢싐 ?? (싢싐 = new CommonFrontEnd.Common.RelayCommand(슳));
+                return _btnBondCalcClick ?? (_btnBondCalcClick = new CommonFrontEnd.Common.RelayCommand(슳));
             }
         }
 
-        private CommonFrontEnd.Common.RelayCommand 싢쌈;
+        private CommonFrontEnd.Common.RelayCommand _orderSlicingCommand;
 
         public CommonFrontEnd.Common.RelayCommand OrderSlicingCommand
         {
             get
             {
-                return 싢쌈 ?? (싢쌈 = new CommonFrontEnd.Common.RelayCommand(싕));
+                return _orderSlicingCommand ?? (_orderSlicingCommand = new CommonFrontEnd.Common.RelayCommand(싕));
             }
         }
 
-        CommonFrontEnd.Common.RelayCommand 쌖슥;
-        CommonFrontEnd.Common.RelayCommand 쌖싟;
+        CommonFrontEnd.Common.RelayCommand _applyDefaultWindowSizeCommand;
+        CommonFrontEnd.Common.RelayCommand _fastOrderEntryWindowCmd;
         public CommonFrontEnd.Common.RelayCommand ApplyDefaultWindowSizeCommand
         {
             get
             {
                 // Binds to the parameterless-object overload of 슥, which only resizes the normal
                 // order window.
-                return 쌖슥 ?? (쌖슥 = new CommonFrontEnd.Common.RelayCommand(슥));
+                return _applyDefaultWindowSizeCommand ?? (_applyDefaultWindowSizeCommand = new CommonFrontEnd.Common.RelayCommand(슥));
             }
         }
         public CommonFrontEnd.Common.RelayCommand FastOrderEntryWindowCmd
@@ -691,7 +691,7 @@ namespace CommonFrontEnd.ViewModel.Order
             get
             {
                 // Switches the terminal to the fast order entry window through 싅.
-                return 쌖싟 ?? (쌖싟 = new CommonFrontEnd.Common.RelayCommand(싅));
+                return _fastOrderEntryWindowCmd ?? (_fastOrderEntryWindowCmd = new CommonFrontEnd.Common.RelayCommand(싅));
             }
         }
         /// <summary>
@@ -844,11 +844,11 @@ namespace CommonFrontEnd.ViewModel.Order
         {
             get
             {
-                return 쌖쌋;
+                return _maxDropDownHeightType;
             }
             set
             {
-                쌖쌋 = value;
+                _maxDropDownHeightType = value;
                 NotifyPropertyChanged("NotifyPopulateBondHeight");
             }
         }
@@ -858,10 +858,10 @@ namespace CommonFrontEnd.ViewModel.Order
         /// </summary>
         public string lblAsstValue
         {
-            get { return 쌖싧; }
+            get { return _lblAsstValue; }
             set
             {
-                쌖싧 = value;
+                _lblAsstValue = value;
                 NotifyPropertyChanged("Lblastvalue");
             }
         }
@@ -870,10 +870,10 @@ namespace CommonFrontEnd.ViewModel.Order
         /// </summary>
         public string RevealedQtyLot
         {
-            get { return 쌖슻; }
+            get { return _revealedQtyLot; }
             set
             {
-                쌖슻 = value;
+                _revealedQtyLot = value;
                 NotifyPropertyChanged("RevealedQtyLot");
             }
         }
@@ -882,10 +882,10 @@ namespace CommonFrontEnd.ViewModel.Order
         /// </summary>
         public string TotalQtyLot
         {
-            get { return 쌖싉; }
+            get { return _totalQtyLot; }
             set
             {
-                쌖싉 = value;
+                _totalQtyLot = value;
                 NotifyPropertyChanged("TotalQtyLot");
             }
         }
@@ -894,10 +894,10 @@ namespace CommonFrontEnd.ViewModel.Order
         /// </summary>
         public int Width
         {
-            get { return 쌖싡; }
+            get { return _width; }
             set
             {
-                쌖싡 = value;
+                _width = value;
                 NotifyPropertyChanged("PopulateUIWidth");
             }
         }
@@ -906,10 +906,10 @@ namespace CommonFrontEnd.ViewModel.Order
         /// </summary>
         public int Height
         {
-            get { return 쌖싁; }
+            get { return _height; }
             set
             {
-                쌖싁 = value;
+                _height = value;
                 NotifyPropertyChanged("PopulateUIHeight");
             }
         }
@@ -918,30 +918,30 @@ namespace CommonFrontEnd.ViewModel.Order
         /// </summary>
         public bool btnLimitEnability
         {
-            get { return 쌖싎; }
-            set { 쌖싎 = value; NotifyPropertyChanged("btnLimitEnability"); }
+            get { return _btnLimitEnability; }
+            set { _btnLimitEnability = value; NotifyPropertyChanged("btnLimitEnability"); }
         }
 
         public bool btnOCOLimitEnability
         {
-            get { return 쌖싰; }
-            set { 쌖싰 = value; NotifyPropertyChanged("btnOCOLimitEnability"); }
+            get { return _btnOCOLimitEnability; }
+            set { _btnOCOLimitEnability = value; NotifyPropertyChanged("btnOCOLimitEnability"); }
         }
 
         public bool SLLimitbtnEnability
         {
-            get { return 쌖슶; }
-            set { 쌖슶 = value; NotifyPropertyChanged("SLLimitbtnEnability"); }
+            get { return _slLimitbtnEnability; }
+            set { _slLimitbtnEnability = value; NotifyPropertyChanged("SLLimitbtnEnability"); }
         }
         public bool SLMarketbtnEnability
         {
-            get { return 쌖슴; }
-            set { 쌖슴 = value; NotifyPropertyChanged("SLMarketbtnEnability"); }
+            get { return _slMarketbtnEnability; }
+            set { _slMarketbtnEnability = value; NotifyPropertyChanged("SLMarketbtnEnability"); }
         }
         internal string BuySellInd
         {
-            get { return 쌖싯; }
-            set { 쌖싯 = value; NotifyPropertyChanged("BuySellInd"); }
+            get { return _buySellInd; }
+            set { _buySellInd = value; NotifyPropertyChanged("BuySellInd"); }
         }
 
         /// <summary>
@@ -950,15 +950,15 @@ namespace CommonFrontEnd.ViewModel.Order
         /// </summary>
         public bool chkBOWOrder
         {
-            get { return 쌖쌛; }
+            get { return _chkBOWOrder; }
             set
             {
                 bool bPrevBOWStatus_PR177 = false;
                 bool boolBowNotLogin_PR177 = false;
                 // The old value must be captured before the field is overwritten, or the
                 // transition could not be detected.
-                bPrevBOWStatus_PR177 = 쌖쌛;
-                쌖쌛 = value;
+                bPrevBOWStatus_PR177 = _chkBOWOrder;
+                _chkBOWOrder = value;
                 NotifyPropertyChanged("chkBOWOrder");
                 if (bPrevBOWStatus_PR177 == false && chkBOWOrder)
                 {
@@ -977,17 +977,17 @@ namespace CommonFrontEnd.ViewModel.Order
         }
         public bool chkSplitOrder
         {
-            get { return 쌖싂; }
+            get { return _chkSplitOrder; }
             set
             {
-                쌖싂 = value;
+                _chkSplitOrder = value;
                 NotifyPropertyChanged("chkSplitOrder");
             }
         }
         public int SplitId
         {
-            get { return 쌖쌒; }
-            set { 쌖쌒 = value; }
+            get { return _splitId; }
+            set { _splitId = value; }
         }
         /// <summary>
         /// Replacing the segment list raises a change notification. Items added to the existing
@@ -995,20 +995,20 @@ namespace CommonFrontEnd.ViewModel.Order
         /// </summary>
         public BindingList<string> ScripSegmentLst
         {
-            get { return 쌖슺; }
+            get { return _scripSegmentLst; }
             set
             {
-                쌖슺 = value;
+                _scripSegmentLst = value;
                 NotifyPropertyChanged("LoadScripSegmentList");
             }
         }
         public List<string> Exchange
         {
-            get { return 쌖쌁; }
+            get { return _exchange; }
 
             set
             {
-                쌖쌁 = value;
+                _exchange = value;
                 NotifyPropertyChanged("Exchange");
             }
         }
@@ -1018,10 +1018,10 @@ namespace CommonFrontEnd.ViewModel.Order
         /// </summary>
         public List<long> ScripCodeLst
         {
-            get { return 쌖싊; }
+            get { return _scripCodeLst; }
             set
             {
-                쌖싊 = value;
+                _scripCodeLst = value;
                 NotifyPropertyChanged("OnExchangeCodeChangedEvent");
             }
         }
@@ -1029,11 +1029,11 @@ namespace CommonFrontEnd.ViewModel.Order
         {
             get
             {
-                return 쌖심;
+                return _orderTypeList;
             }
             set
             {
-                쌖심 = value;
+                _orderTypeList = value;
                 NotifyPropertyChanged("OrderTypeList");
             }
         }
@@ -1043,10 +1043,10 @@ namespace CommonFrontEnd.ViewModel.Order
         /// </summary>
         public List<string> ScripSymLst
         {
-            get { return 쌖싽; }
+            get { return _scripSymLst; }
             set
             {
-                쌖싽 = value;
+                _scripSymLst = value;
                 NotifyPropertyChanged("OnSymbolChangedEvent");
             }
         }

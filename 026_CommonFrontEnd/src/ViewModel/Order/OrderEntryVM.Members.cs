@@ -113,13 +113,13 @@ namespace CommonFrontEnd.ViewModel.Order
         private string Validate_Message;
         private bool 쌓쌛;
         private int 쌖슪;
-        private bool 쌖슴;
-        private bool 쌖슶;
-        private int 쌖싁;
-        private bool 쌖싂;
+        private bool _slMarketbtnEnability;
+        private bool _slLimitbtnEnability;
+        private int _height;
+        private bool _chkSplitOrder;
         private string 쌖싈;
-        private bool 쌖싎;
-        private bool 쌖싗;
+        private bool _btnLimitEnability;
+        private bool _isFiveLacSelected;
         private bool 쌖싘;
         private bool 쌖식;
         private long 쌖신;
@@ -127,14 +127,14 @@ namespace CommonFrontEnd.ViewModel.Order
         private bool 쌖실;
         private bool 쌖싩;
         private bool 쌖싮;
-        private bool 쌖싰;
+        private bool _btnOCOLimitEnability;
         private string 쌖싴;
         private string 쌖싿;
         private static NormalOrderEntry 쌖쌄;
-        private int 쌖쌋;
-        private int 쌖쌒;
+        private int _maxDropDownHeightType;
+        private int _splitId;
         private int 쌖쌚;
-        private bool 쌖쌛;
+        private bool _chkBOWOrder;
 
         private string _appendedChar;
         public string AppendedChar { get { return _appendedChar; } set { _appendedChar = value; NotifyPropertyChanged(); } }

@@ -231,7 +231,7 @@ namespace CommonFrontEnd.ViewModel.Order
         public RelayCommand Window_Loaded
         {
             // Lazily creates the command once and caches it in the backing field.
-            get { return 쌓싓 ?? (쌓싓 = new RelayCommand(this.슪)); }
+            get { return _window_Loaded ?? (_window_Loaded = new RelayCommand(this.슪)); }
         }
 
         /// <summary>
@@ -432,10 +432,10 @@ namespace CommonFrontEnd.ViewModel.Order
 
         public bool WeeklySeriesChk
         {
-            get { return 쌓싒; }
+            get { return _weeklySeriesChk; }
             set
             {
-                쌓싒 = value;
+                _weeklySeriesChk = value;
                 NotifyPropertyChanged(nameof(WeeklySeriesChk));
                 // Toggling weekly series rebuilds the segment-dependent data through 싴 for the
                 // current segment.
@@ -444,20 +444,20 @@ namespace CommonFrontEnd.ViewModel.Order
         }
         public BindingList<string> SeriesTypeLst
         {
-            get { return 쌓싢; }
+            get { return _seriesTypeLst; }
             set
             {
-                쌓싢 = value;
+                _seriesTypeLst = value;
                 NotifyPropertyChanged(nameof(SeriesTypeLst));
             }
         }
 
         public string SelectedSeriesType
         {
-            get { return 쌓쌖; }
+            get { return _selectedSeriesType; }
             set
             {
-                쌓쌖 = value;
+                _selectedSeriesType = value;
                 NotifyPropertyChanged(nameof(SelectedSeriesType));
                 // Changing the series type also triggers a rebuild through 싴, so the setter is not
                 // a plain store.
@@ -467,19 +467,19 @@ namespace CommonFrontEnd.ViewModel.Order
 
         public int ChkWeekSeriesTabIndex
         {
-            get { return 쌓쌓; }
+            get { return _chkWeekSeriesTabIndex; }
             set
             {
-                쌓쌓 = value;
+                _chkWeekSeriesTabIndex = value;
                 NotifyPropertyChanged(nameof(ChkWeekSeriesTabIndex));
             }
         }
         public int SeriesTypeTabIndex
         {
-            get { return 쌓습; }
+            get { return _seriesTypeTabIndex; }
             set
             {
-                쌓습 = value;
+                _seriesTypeTabIndex = value;
                 NotifyPropertyChanged(nameof(SeriesTypeTabIndex));
             }
         }

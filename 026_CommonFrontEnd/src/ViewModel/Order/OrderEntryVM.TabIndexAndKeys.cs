@@ -380,11 +380,11 @@ namespace CommonFrontEnd.ViewModel.Order
 		{
 			get
 			{
-				return 쌓싻;
+				return _bowCheckTabIndex;
 			}
 			set
 			{
-				쌓싻 = value;
+				_bowCheckTabIndex = value;
 				NotifyPropertyChanged(b.wn.슯쌑());
 			}
 		}
@@ -393,11 +393,11 @@ namespace CommonFrontEnd.ViewModel.Order
 		{
 			get
 			{
-				return 쌓쌡;
+				return _ddlSegmentTypeTabIndex;
 			}
 			set
 			{
-				쌓쌡 = value;
+				_ddlSegmentTypeTabIndex = value;
 				NotifyPropertyChanged(b.wn.슯슰());
 			}
 		}
@@ -406,11 +406,11 @@ namespace CommonFrontEnd.ViewModel.Order
 		{
 			get
 			{
-				return 쌓싶;
+				return _ocoBtnLimitTabIndex;
 			}
 			set
 			{
-				쌓싶 = value;
+				_ocoBtnLimitTabIndex = value;
 				NotifyPropertyChanged(b.wn.슯싑());
 			}
 		}
@@ -419,11 +419,11 @@ namespace CommonFrontEnd.ViewModel.Order
 		{
 			get
 			{
-				return 쌓슫;
+				return _slLimitBtnTabIndex;
 			}
 			set
 			{
-				쌓슫 = value;
+				_slLimitBtnTabIndex = value;
 				NotifyPropertyChanged(b.wn.슯싓());
 			}
 		}
@@ -432,11 +432,11 @@ namespace CommonFrontEnd.ViewModel.Order
 		{
 			get
 			{
-				return 쌓슯;
+				return _slMktBtnTabIndex;
 			}
 			set
 			{
-				쌓슯 = value;
+				_slMktBtnTabIndex = value;
 				NotifyPropertyChanged(b.wn.슯싒());
 			}
 		}
@@ -445,11 +445,11 @@ namespace CommonFrontEnd.ViewModel.Order
 		{
 			get
 			{
-				return 쌓쌉;
+				return _equityScripIDTabIndex;
 			}
 			set
 			{
-				쌓쌉 = value;
+				_equityScripIDTabIndex = value;
 				NotifyPropertyChanged(b.wn.슯싢());
 			}
 		}
@@ -458,11 +458,11 @@ namespace CommonFrontEnd.ViewModel.Order
 		{
 			get
 			{
-				return 쌓싍;
+				return _equityScripCdTabIndex;
 			}
 			set
 			{
-				쌓싍 = value;
+				_equityScripCdTabIndex = value;
 				NotifyPropertyChanged(b.wn.슯쌖());
 			}
 		}
@@ -471,11 +471,11 @@ namespace CommonFrontEnd.ViewModel.Order
 		{
 			get
 			{
-				return 쌓싸;
+				return _grpBuySellTabIndex;
 			}
 			set
 			{
-				쌓싸 = value;
+				_grpBuySellTabIndex = value;
 				NotifyPropertyChanged(b.wn.슯쌓());
 			}
 		}
@@ -484,11 +484,11 @@ namespace CommonFrontEnd.ViewModel.Order
 		{
 			get
 			{
-				return 쌓쌝;
+				return _rdoBuyTabIndex;
 			}
 			set
 			{
-				쌓쌝 = value;
+				_rdoBuyTabIndex = value;
 				NotifyPropertyChanged(b.wn.슯습());
 			}
 		}
@@ -497,11 +497,11 @@ namespace CommonFrontEnd.ViewModel.Order
 		{
 			get
 			{
-				return 쌓쌇;
+				return _rdoSellTabIndex;
 			}
 			set
 			{
-				쌓쌇 = value;
+				_rdoSellTabIndex = value;
 				NotifyPropertyChanged(b.wn.슯싾());
 			}
 		}
@@ -510,11 +510,11 @@ namespace CommonFrontEnd.ViewModel.Order
 		{
 			get
 			{
-				return 쌓슿;
+				return _txtTotalLotTabIndex;
 			}
 			set
 			{
-				쌓슿 = value;
+				_txtTotalLotTabIndex = value;
 				NotifyPropertyChanged(b.wn.슯슲());
 			}
 		}
@@ -523,11 +523,11 @@ namespace CommonFrontEnd.ViewModel.Order
 		{
 			get
 			{
-				return 쌓쌎;
+				return _txtRevealedQtyTabIndex;
 			}
 			set
 			{
-				쌓쌎 = value;
+				_txtRevealedQtyTabIndex = value;
 				NotifyPropertyChanged(b.wn.슯쌙());
 			}
 		}
@@ -536,11 +536,11 @@ namespace CommonFrontEnd.ViewModel.Order
 		{
 			get
 			{
-				return 쌓싷;
+				return _txtRateTabIndex;
 			}
 			set
 			{
-				쌓싷 = value;
+				_txtRateTabIndex = value;
 				NotifyPropertyChanged(b.wn.슯싚());
 			}
 		}
@@ -549,11 +549,11 @@ namespace CommonFrontEnd.ViewModel.Order
 		{
 			get
 			{
-				return 쌓승;
+				return _retTabIndex;
 			}
 			set
 			{
-				쌓승 = value;
+				_retTabIndex = value;
 				NotifyPropertyChanged(b.wn.슯쌠());
 			}
 		}
@@ -562,11 +562,11 @@ namespace CommonFrontEnd.ViewModel.Order
 		{
 			get
 			{
-				return 쌓쌂;
+				return _chkShortClientTabIndex;
 			}
 			set
 			{
-				쌓쌂 = value;
+				_chkShortClientTabIndex = value;
 				NotifyPropertyChanged(b.wn.슯싖());
 			}
 		}
@@ -575,11 +575,11 @@ namespace CommonFrontEnd.ViewModel.Order
 		{
 			get
 			{
-				return 쌓싞;
+				return _drpdwnShortClientTabIndex;
 			}
 			set
 			{
-				쌓싞 = value;
+				_drpdwnShortClientTabIndex = value;
 				NotifyPropertyChanged(b.wn.슯쌅());
 			}
 		}
@@ -588,11 +588,11 @@ namespace CommonFrontEnd.ViewModel.Order
 		{
 			get
 			{
-				return 쌓싵;
+				return _drpdwnBOWShortClientTabIndex;
 			}
 			set
 			{
-				쌓싵 = value;
+				_drpdwnBOWShortClientTabIndex = value;
 				NotifyPropertyChanged(b.wn.슯싀());
 			}
 		}
@@ -601,11 +601,11 @@ namespace CommonFrontEnd.ViewModel.Order
 		{
 			get
 			{
-				return 쌓싲;
+				return _drpdwnClientTypeTabIndex;
 			}
 			set
 			{
-				쌓싲 = value;
+				_drpdwnClientTypeTabIndex = value;
 				NotifyPropertyChanged(b.wn.슯싛());
 			}
 		}
@@ -614,11 +614,11 @@ namespace CommonFrontEnd.ViewModel.Order
 		{
 			get
 			{
-				return 쌓싄;
+				return _txtClientNameTabIndex;
 			}
 			set
 			{
-				쌓싄 = value;
+				_txtClientNameTabIndex = value;
 				NotifyPropertyChanged(b.wn.슯쌀());
 			}
 		}
@@ -627,11 +627,11 @@ namespace CommonFrontEnd.ViewModel.Order
 		{
 			get
 			{
-				return 쌓쌏;
+				return _ocoCheckTabIndex;
 			}
 			set
 			{
-				쌓쌏 = value;
+				_ocoCheckTabIndex = value;
 				NotifyPropertyChanged(b.wn.슯슽());
 			}
 		}
@@ -640,11 +640,11 @@ namespace CommonFrontEnd.ViewModel.Order
 		{
 			get
 			{
-				return 쌓싥;
+				return _txtOCOTriggerRateTabIndex;
 			}
 			set
 			{
-				쌓싥 = value;
+				_txtOCOTriggerRateTabIndex = value;
 				NotifyPropertyChanged(b.wn.슯쌘());
 			}
 		}
@@ -653,11 +653,11 @@ namespace CommonFrontEnd.ViewModel.Order
 		{
 			get
 			{
-				return 쌓쌐;
+				return _btnRefreshTabIndex;
 			}
 			set
 			{
-				쌓쌐 = value;
+				_btnRefreshTabIndex = value;
 				NotifyPropertyChanged(b.wn.슯슩());
 			}
 		}
@@ -666,11 +666,11 @@ namespace CommonFrontEnd.ViewModel.Order
 		{
 			get
 			{
-				return 쌓슾;
+				return _btnLimitTabIndex;
 			}
 			set
 			{
-				쌓슾 = value;
+				_btnLimitTabIndex = value;
 				NotifyPropertyChanged(b.wn.슯쌔());
 			}
 		}
@@ -679,11 +679,11 @@ namespace CommonFrontEnd.ViewModel.Order
 		{
 			get
 			{
-				return 쌓쌣;
+				return _btnMarketTabIndex;
 			}
 			set
 			{
-				쌓쌣 = value;
+				_btnMarketTabIndex = value;
 				NotifyPropertyChanged(b.wn.슯슧());
 			}
 		}
@@ -692,11 +692,11 @@ namespace CommonFrontEnd.ViewModel.Order
 		{
 			get
 			{
-				return 쌓싔;
+				return _btnBlockDealTabIndex;
 			}
 			set
 			{
-				쌓싔 = value;
+				_btnBlockDealTabIndex = value;
 				NotifyPropertyChanged(b.wn.슯싐());
 			}
 		}
@@ -705,11 +705,11 @@ namespace CommonFrontEnd.ViewModel.Order
 		{
 			get
 			{
-				return 쌓슼;
+				return _txtMktProfitPercentageTabIndex;
 			}
 			set
 			{
-				쌓슼 = value;
+				_txtMktProfitPercentageTabIndex = value;
 				NotifyPropertyChanged(b.wn.슯쌈());
 			}
 		}
@@ -718,11 +718,11 @@ namespace CommonFrontEnd.ViewModel.Order
 		{
 			get
 			{
-				return 쌓슷;
+				return _chkEnblRevQtyTabIndex;
 			}
 			set
 			{
-				쌓슷 = value;
+				_chkEnblRevQtyTabIndex = value;
 				NotifyPropertyChanged(b.wn.쌉슥());
 			}
 		}
@@ -731,11 +731,11 @@ namespace CommonFrontEnd.ViewModel.Order
 		{
 			get
 			{
-				return 쌓쌊;
+				return _chkBox5LTabIndex;
 			}
 			set
 			{
-				쌓쌊 = value;
+				_chkBox5LTabIndex = value;
 				NotifyPropertyChanged(b.wn.쌉싟());
 			}
 		}
@@ -748,11 +748,11 @@ namespace CommonFrontEnd.ViewModel.Order
 		{
 			get
 			{
-				return 쌓쌌;
+				return _myProperty;
 			}
 			set
 			{
-				쌓쌌 = value;
+				_myProperty = value;
 			}
 		}
 
@@ -760,11 +760,11 @@ namespace CommonFrontEnd.ViewModel.Order
 		{
 			get
 			{
-				return 쌓쌍;
+				return _btnSearchCorpActionTabIndex;
 			}
 			set
 			{
-				쌓쌍 = value;
+				_btnSearchCorpActionTabIndex = value;
 				NotifyPropertyChanged(b.wn.쌉신());
 			}
 		}
@@ -773,11 +773,11 @@ namespace CommonFrontEnd.ViewModel.Order
 		{
 			get
 			{
-				return 쌓싼;
+				return _btnOrderSliceCalcTabIndex;
 			}
 			set
 			{
-				쌓싼 = value;
+				_btnOrderSliceCalcTabIndex = value;
 				NotifyPropertyChanged(b.wn.쌉쌋());
 			}
 		}
@@ -786,11 +786,11 @@ namespace CommonFrontEnd.ViewModel.Order
 		{
 			get
 			{
-				return 쌓스;
+				return _derScripIdTabIndex;
 			}
 			set
 			{
-				쌓스 = value;
+				_derScripIdTabIndex = value;
 				NotifyPropertyChanged(b.wn.쌉쌢());
 			}
 		}
@@ -799,11 +799,11 @@ namespace CommonFrontEnd.ViewModel.Order
 		{
 			get
 			{
-				return 쌓슸;
+				return _derivcodeTabIndex;
 			}
 			set
 			{
-				쌓슸 = value;
+				_derivcodeTabIndex = value;
 				NotifyPropertyChanged(b.wn.쌉싧());
 			}
 		}
@@ -812,11 +812,11 @@ namespace CommonFrontEnd.ViewModel.Order
 		{
 			get
 			{
-				return 쌓쌟;
+				return _txtParticipantCodeTabIndex;
 			}
 			set
 			{
-				쌓쌟 = value;
+				_txtParticipantCodeTabIndex = value;
 				NotifyPropertyChanged(b.wn.쌉슻());
 			}
 		}
@@ -825,11 +825,11 @@ namespace CommonFrontEnd.ViewModel.Order
 		{
 			get
 			{
-				return 쌓싌;
+				return _btnDerChainTabIndex;
 			}
 			set
 			{
-				쌓싌 = value;
+				_btnDerChainTabIndex = value;
 				NotifyPropertyChanged(b.wn.쌉싉());
 			}
 		}
@@ -838,11 +838,11 @@ namespace CommonFrontEnd.ViewModel.Order
 		{
 			get
 			{
-				return 쌓싫;
+				return _cbInstrumentTypeTabIndex;
 			}
 			set
 			{
-				쌓싫 = value;
+				_cbInstrumentTypeTabIndex = value;
 				NotifyPropertyChanged(b.wn.쌉싡());
 			}
 		}
@@ -851,11 +851,11 @@ namespace CommonFrontEnd.ViewModel.Order
 		{
 			get
 			{
-				return 쌓십;
+				return _cbUnderLyingAssetTabIndex;
 			}
 			set
 			{
-				쌓십 = value;
+				_cbUnderLyingAssetTabIndex = value;
 				NotifyPropertyChanged(b.wn.쌉싁());
 			}
 		}
@@ -864,11 +864,11 @@ namespace CommonFrontEnd.ViewModel.Order
 		{
 			get
 			{
-				return 쌓싹;
+				return _cbExpiryTabIndex;
 			}
 			set
 			{
-				쌓싹 = value;
+				_cbExpiryTabIndex = value;
 				NotifyPropertyChanged(b.wn.쌉싎());
 			}
 		}
@@ -877,11 +877,11 @@ namespace CommonFrontEnd.ViewModel.Order
 		{
 			get
 			{
-				return 쌓쌑;
+				return _cbStrikePriceTabIndex;
 			}
 			set
 			{
-				쌓쌑 = value;
+				_cbStrikePriceTabIndex = value;
 				NotifyPropertyChanged(b.wn.쌉싰());
 			}
 		}
@@ -890,11 +890,11 @@ namespace CommonFrontEnd.ViewModel.Order
 		{
 			get
 			{
-				return 쌓슰;
+				return _btnBondCalcTabIndex;
 			}
 			set
 			{
-				쌓슰 = value;
+				_btnBondCalcTabIndex = value;
 				NotifyPropertyChanged(b.wn.쌉슶());
 			}
 		}
@@ -907,11 +907,11 @@ namespace CommonFrontEnd.ViewModel.Order
 		{
 			get
 			{
-				return 쌓싑;
+				return _txtMessageTabIndex;
 			}
 			set
 			{
-				쌓싑 = value;
+				_txtMessageTabIndex = value;
 			}
 		}
 	}

@@ -7,17 +7,17 @@ namespace CommonFrontEnd.ViewModel.Touchline
     public partial class MarketWatchVM
     {
         // Backing fields of the properties.
-        private bool 싈싅;
-        private static bool 싈싕;
-        private string 싈싨;
-        private static string 싈싵;
-        private int 싈싶;
-        private string 싈싻;
-        private string 싈쌈;
-        private string 싈쌏;
-        private string 실슥;
-        private string 실신;
-        private static string 실쌚;
+        private bool _isEnableFilter;
+        private static bool _cmbEnableGroup;
+        private string _width;
+        private static string _groupSelectedItem;
+        private int _legCount;
+        private string _height;
+        private string _txtScripID;
+        private string _filterVisibility;
+        private string _txtScripCode;
+        private string _gridLinesVisibility;
+        private static string _groupComboSelectedItem;
 
         // The state of the key search, the scrip last selected, the scrip column names and the row being inserted.
         private bool 싈쌞;

@@ -28,10 +28,10 @@ namespace CommonFrontEnd.ViewModel.Touchline
     {
         public static string GroupComboSelectedItem
         {
-            get { return 실쌚; }
+            get { return _groupComboSelectedItem; }
             set
             {
-                실쌚 = value;
+                _groupComboSelectedItem = value;
                 NotifyStaticPropertyChanged(nameof(GroupComboSelectedItem));
             }
         }

@@ -103,7 +103,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
         /// This is a static property, so its change is raised through StaticPropertyChanged rather
         /// than the instance PropertyChanged event.
         /// </summary>
-        public static bool cmbEnableGroup { get { return 싈싕; } set { 싈싕 = value; NotifyStaticPropertyChanged("cmbEnableGroup"); } }
+        public static bool cmbEnableGroup { get { return _cmbEnableGroup; } set { _cmbEnableGroup = value; NotifyStaticPropertyChanged("cmbEnableGroup"); } }
 
         #region Search column name
         public static string SearchColumn
@@ -123,8 +123,8 @@ namespace CommonFrontEnd.ViewModel.Touchline
         #region Filter Visibility
         public bool isEnableFilter
         {
-            get { return 싈싅; }
-            set { 싈싅 = value; NotifyPropertyChanged("isEnableFilter"); }
+            get { return _isEnableFilter; }
+            set { _isEnableFilter = value; NotifyPropertyChanged("isEnableFilter"); }
         }
         #endregion
 
@@ -181,10 +181,10 @@ namespace CommonFrontEnd.ViewModel.Touchline
         #region User Control Width
         public string Width
         {
-            get { return 싈싨; }
+            get { return _width; }
             set
             {
-                싈싨 = value;
+                _width = value;
                 NotifyPropertyChanged("Width");
             }
         }
@@ -192,10 +192,10 @@ namespace CommonFrontEnd.ViewModel.Touchline
         #region User Control Height
         public string Height
         {
-            get { return 싈싻; }
+            get { return _height; }
             set
             {
-                싈싻 = value;
+                _height = value;
                 NotifyPropertyChanged("Height");
             }
         }
@@ -206,12 +206,12 @@ namespace CommonFrontEnd.ViewModel.Touchline
         #region Maintaining number of legs
         public int LegCount
         {
-            get { return 싈싶; }
+            get { return _legCount; }
             // LegCount raises no change notification, so bindings read it only when they are first
             // evaluated.
             set
             {
-                싈싶 = value;
+                _legCount = value;
             }
         }
         #endregion
@@ -324,8 +324,8 @@ namespace CommonFrontEnd.ViewModel.Touchline
         #region group combo clicked item
         public static string GroupSelectedItem
         {
-            get { return 싈싵; }
-            set { 싈싵 = value; NotifyStaticPropertyChanged("GroupSelectedItem"); }
+            get { return _groupSelectedItem; }
+            set { _groupSelectedItem = value; NotifyStaticPropertyChanged("GroupSelectedItem"); }
         }
         #endregion
         #region all markets selected item
@@ -348,8 +348,8 @@ namespace CommonFrontEnd.ViewModel.Touchline
         #region button filter
         public string FilterVisibility
         {
-            get { return 싈쌏; }
-            set { 싈쌏 = value; NotifyPropertyChanged("FilterVisibility"); }
+            get { return _filterVisibility; }
+            set { _filterVisibility = value; NotifyPropertyChanged("FilterVisibility"); }
         }
         #endregion
         private static MarketWatchModel selectedItem;
@@ -806,19 +806,19 @@ namespace CommonFrontEnd.ViewModel.Touchline
         #region TextBox Search TextChange Event
         public string txtScripID
         {
-            get { return 싈쌈; }
+            get { return _txtScripID; }
             // OnScrollPage runs before the change notification, so listeners see the text only
             // after the page has been repositioned.
-            set { 싈쌈 = value; OnScrollPage(); NotifyPropertyChanged("txtScripID"); }
+            set { _txtScripID = value; OnScrollPage(); NotifyPropertyChanged("txtScripID"); }
         }
         #endregion
         #region TextBox Search TextChange Event
         public string txtScripCode
         {
-            get { return 실슥; }
+            get { return _txtScripCode; }
             // This follows the same order as txtScripID: the page is scrolled first, then the
             // binding is notified.
-            set { 실슥 = value; OnScrollPage(); NotifyPropertyChanged("txtScripCode"); }
+            set { _txtScripCode = value; OnScrollPage(); NotifyPropertyChanged("txtScripCode"); }
         }
         #endregion
 
@@ -836,10 +836,10 @@ namespace CommonFrontEnd.ViewModel.Touchline
         #region Grid Line visiblity
         public string GridLinesVisibility
         {
-            get { return 실신; }
+            get { return _gridLinesVisibility; }
             set
             {
-                실신 = value;
+                _gridLinesVisibility = value;
                 NotifyPropertyChanged("GridLinesVisibility");
             }
         }

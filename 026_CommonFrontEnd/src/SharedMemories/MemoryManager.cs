@@ -160,9 +160,9 @@ namespace CommonFrontEnd.SharedMemories
 
         // The reply being reassembled across reads (ProcessRecdBuffer): its bytes, how many have
         // arrived, and how many are still owed.
-        private static byte[] 싗쌂 = new byte[MaxBufferSize];
-        private static int 싗싞;
-        private static int 싗쌎;
+        private static byte[] replyBuffer = new byte[MaxBufferSize];
+        private static int replyBytesReceived;
+        private static int replyBytesOwed;
 
         private static BowProcessor bowProcessor;
 
@@ -252,72 +252,72 @@ namespace CommonFrontEnd.SharedMemories
             {
                 // The reassembly buffer is created only when nothing is pending, so a frame split
                 // across calls keeps the bytes already gathered.
-                if (싗쌎 == 0)
-                    싗쌂 = new byte[MaxBufferSize];
+                if (replyBytesOwed == 0)
+                    replyBuffer = new byte[MaxBufferSize];
                 while (nBytesAvilable > 0)
                 {
                     // The first 8 bytes of each reply are a header, and the body length is read as
                     // a 32-bit integer at offset 4. Until all 8 have arrived, this branch only
                     // gathers header bytes. A frame's total size is that length plus 8.
-                    if (싗싞 == 0 || 싗싞 < 8)
+                    if (replyBytesReceived == 0 || replyBytesReceived < 8)
                     {
                         #region GETTING LENGTH OF TRADE
                         // A header cut short in an earlier call is finished here before the body
                         // length can be read.
-                        if (싗싞 > 0)
+                        if (replyBytesReceived > 0)
                         {
-                            if (!(nBytesAvilable < 싗쌎))
+                            if (!(nBytesAvilable < replyBytesOwed))
                             {
-                                Array.Copy(Data, nIndex, 싗쌂, 싗싞, 싗쌎);
-                                싗싞 += 싗쌎;
-                                nBytesAvilable -= 싗쌎;
-                                nIndex += 싗쌎;
-                                싗쌎 = 0;
-                                nMsgLen = BitConverter.ToInt32(싗쌂, 4);
+                                Array.Copy(Data, nIndex, replyBuffer, replyBytesReceived, replyBytesOwed);
+                                replyBytesReceived += replyBytesOwed;
+                                nBytesAvilable -= replyBytesOwed;
+                                nIndex += replyBytesOwed;
+                                replyBytesOwed = 0;
+                                nMsgLen = BitConverter.ToInt32(replyBuffer, 4);
                             }
                             else
                             {
-                                Array.Copy(Data, nIndex, 싗쌂, 싗싞, nBytesAvilable);
-                                싗싞 += nBytesAvilable;
-                                싗쌎 -= nBytesAvilable;
+                                Array.Copy(Data, nIndex, replyBuffer, replyBytesReceived, nBytesAvilable);
+                                replyBytesReceived += nBytesAvilable;
+                                replyBytesOwed -= nBytesAvilable;
                                 nIndex += nBytesAvilable;
                                 nBytesAvilable = 0;
                                 break;
                             }
                         }
-                        else if (싗싞 == 0)
+                        else if (replyBytesReceived == 0)
                         {
                             // With at least 8 bytes on hand the whole header is taken at once.
                             // With fewer, what arrived is stored and the shortfall is recorded.
                             // For example, 5 bytes leave 3 still needed for the header.
                             if (!(nBytesAvilable < 8))
                             {
-                                Array.Copy(Data, nIndex, 싗쌂, 싗싞, 8);
-                                싗싞 += 8;
+                                Array.Copy(Data, nIndex, replyBuffer, replyBytesReceived, 8);
+                                replyBytesReceived += 8;
                                 nIndex += 8;
                                 nBytesAvilable -= 8;
-                                nMsgLen = BitConverter.ToInt32(싗쌂, 4);
+                                nMsgLen = BitConverter.ToInt32(replyBuffer, 4);
                             }
                             else
                             {
-                                Array.Copy(Data, nIndex, 싗쌂, 싗싞, nBytesAvilable);
-                                싗싞 += nBytesAvilable;
+                                Array.Copy(Data, nIndex, replyBuffer, replyBytesReceived, nBytesAvilable);
+                                replyBytesReceived += nBytesAvilable;
                                 nIndex += nBytesAvilable;
-                                싗쌎 = 8 - nBytesAvilable;
+                                replyBytesOwed = 8 - nBytesAvilable;
                                 nBytesAvilable = 0;
                                 break;
                             }
                         }
 
-                        nMsgLen = BitConverter.ToInt32(싗쌂, 4);
+                        nMsgLen = BitConverter.ToInt32(replyBuffer, 4);
                         // A length below zero or past the buffer less its 8-byte header cannot be
                         // framed, so the partial state is reset and the rest of this chunk is
                         // dropped rather than copied past the end of the 131072-byte buffer. With
                         // the limit at 131064, a length of 131065 is rejected.
                         if (nMsgLen < 0 || nMsgLen > MaxBufferSize - 8)
                         {
-                            싗싞 = 0;
-                            싗쌎 = 0;
+                            replyBytesReceived = 0;
+                            replyBytesOwed = 0;
                             ExceptionUtility.LogError(new InvalidOperationException("Reply length out of range: " + nMsgLen.ToString()));
                             break;
                         }
@@ -326,10 +326,10 @@ namespace CommonFrontEnd.SharedMemories
                         // left, 40 are still owed.
                         if (nBytesAvilable < nMsgLen)
                         {
-                            Array.Copy(Data, nIndex, 싗쌂, 싗싞, nBytesAvilable);
+                            Array.Copy(Data, nIndex, replyBuffer, replyBytesReceived, nBytesAvilable);
                             nIndex += nBytesAvilable;
-                            싗싞 += nBytesAvilable;
-                            싗쌎 = nMsgLen - nBytesAvilable;
+                            replyBytesReceived += nBytesAvilable;
+                            replyBytesOwed = nMsgLen - nBytesAvilable;
                             nBytesAvilable = 0;
                             break;
                         }
@@ -342,23 +342,23 @@ namespace CommonFrontEnd.SharedMemories
                         // A body left unfinished by an earlier call is completed first. Otherwise
                         // the whole body is taken from this chunk, starting right after its
                         // header.
-                        if (싗쌎 > 0)
+                        if (replyBytesOwed > 0)
                         {
-                            if (!(nBytesAvilable < 싗쌎))
+                            if (!(nBytesAvilable < replyBytesOwed))
                             {
-                                Array.Copy(Data, nIndex, 싗쌂, 싗싞, 싗쌎);
-                                nIndex += 싗쌎;
-                                싗싞 += 싗쌎;
-                                nBytesAvilable -= 싗쌎;
-                                싗쌎 = 0;
-                                nMsgLen = BitConverter.ToInt32(싗쌂, 4);
+                                Array.Copy(Data, nIndex, replyBuffer, replyBytesReceived, replyBytesOwed);
+                                nIndex += replyBytesOwed;
+                                replyBytesReceived += replyBytesOwed;
+                                nBytesAvilable -= replyBytesOwed;
+                                replyBytesOwed = 0;
+                                nMsgLen = BitConverter.ToInt32(replyBuffer, 4);
                             }
                             else
                             {
-                                Array.Copy(Data, nIndex, 싗쌂, 싗싞, nBytesAvilable);
+                                Array.Copy(Data, nIndex, replyBuffer, replyBytesReceived, nBytesAvilable);
                                 nIndex += nBytesAvilable;
-                                싗싞 += nBytesAvilable;
-                                싗쌎 -= nBytesAvilable;
+                                replyBytesReceived += nBytesAvilable;
+                                replyBytesOwed -= nBytesAvilable;
                                 nBytesAvilable = 0;
                                 break;
                             }
@@ -367,18 +367,18 @@ namespace CommonFrontEnd.SharedMemories
                         {
                             if (!(nBytesAvilable < nMsgLen))
                             {
-                                Array.Copy(Data, nIndex, 싗쌂, 싗싞, nMsgLen);
+                                Array.Copy(Data, nIndex, replyBuffer, replyBytesReceived, nMsgLen);
                                 nIndex += nMsgLen;
-                                싗싞 += nMsgLen;
+                                replyBytesReceived += nMsgLen;
                                 nBytesAvilable -= nMsgLen;
 
                             }
                             else
                             {
-                                Array.Copy(Data, nIndex, 싗쌂, 싗싞, nBytesAvilable);
+                                Array.Copy(Data, nIndex, replyBuffer, replyBytesReceived, nBytesAvilable);
                                 nIndex += nBytesAvilable;
-                                싗싞 += nBytesAvilable;
-                                싗쌎 -= nBytesAvilable;
+                                replyBytesReceived += nBytesAvilable;
+                                replyBytesOwed -= nBytesAvilable;
                                 nBytesAvilable = 0;
                                 break;
                             }
@@ -386,9 +386,9 @@ namespace CommonFrontEnd.SharedMemories
                         // The frame is complete, so the fill position is reset before copying it
                         // out. The next reply then starts at the front of the buffer, and each
                         // frame gets its own array that later buffering cannot overwrite.
-                        싗싞 = 0;
+                        replyBytesReceived = 0;
                         byte[] Packet = new byte[nMsgLen + 8];
-                        Array.Copy(싗쌂, Packet, nMsgLen + 8);
+                        Array.Copy(replyBuffer, Packet, nMsgLen + 8);
                         if (InstituteDataProcessor.GETInstance.IsInstTerminal)
                         {
                             #region Decrypting and Logging Response

@@ -95,7 +95,7 @@ namespace CommonFrontEnd.ViewModel.Institution
 						// values for this split.
 						ProcessParentUpdateModified(splitID, ref parentUpdateModified, ref equilibriumID, ref lineSeq);
 
-						쌔슮.WriteLine(buyMemberBatchBrkNickCode + Constants.delimiter +
+						allocationReportWriter.WriteLine(buyMemberBatchBrkNickCode + Constants.delimiter +
 												   buyMemberBatchCPCode + Constants.delimiter +
 												   equilibriumInstId + Constants.delimiter +
 												   auditFlag + Constants.delimiter +
@@ -116,13 +116,13 @@ namespace CommonFrontEnd.ViewModel.Institution
 
 				// The writer is flushed and closed before its underlying stream is closed. The
 				// stream's Name is still read afterwards for the message.
-				쌔슮.Flush();
-				쌔슮.Close();
-				쌔쌕.Close();
+				allocationReportWriter.Flush();
+				allocationReportWriter.Close();
+				allocationReportStream.Close();
 
 				if (ShowAllocationFileMessage)
 				{
-					System.Windows.MessageBox.Show(Constants.AR_FilePath + 쌔쌕.Name + Constants.AR_FilePath_Create);
+					System.Windows.MessageBox.Show(Constants.AR_FilePath + allocationReportStream.Name + Constants.AR_FilePath_Create);
 				}
 			}
 			catch (Exception ex)
@@ -281,11 +281,11 @@ namespace CommonFrontEnd.ViewModel.Institution
 						OutPutFilePath = GetNextSeq(OutPutFilePath, filename, Convert.ToDateTime(LastIncrementalFileTime), todaysDateTime, IsIncrementalFile);
 						// FileMode.Create truncates an existing file with the same name, and
 						// FileShare.ReadWrite lets other readers open it while it is written.
-						쌔쌕 = new FileStream(OutPutFilePath, FileMode.Create, FileAccess.Write, FileShare.ReadWrite);
-						쌔슮 = new StreamWriter(쌔쌕);
+						allocationReportStream = new FileStream(OutPutFilePath, FileMode.Create, FileAccess.Write, FileShare.ReadWrite);
+						allocationReportWriter = new StreamWriter(allocationReportStream);
 						// The header line goes out first, then AllocationReportProcess writes the
 						// body.
-						쌔슮.WriteLine(Constants.AROrderID);
+						allocationReportWriter.WriteLine(Constants.AROrderID);
 						AllocationReportProcess();
 					}
 					else if (!IsIncrementalFile)
@@ -304,14 +304,14 @@ namespace CommonFrontEnd.ViewModel.Institution
 					}
 					else
 					{
-						if (쌔슮 != null)
+						if (allocationReportWriter != null)
 						{
-							쌔슮.Flush();
-							쌔슮.Close();
+							allocationReportWriter.Flush();
+							allocationReportWriter.Close();
 						}
-						if (쌔쌕 != null)
+						if (allocationReportStream != null)
 						{
-							쌔쌕.Close();
+							allocationReportStream.Close();
 						}
 					}
 				}
@@ -391,37 +391,37 @@ namespace CommonFrontEnd.ViewModel.Institution
 		#region CME parent eligible for execution flag - send intimation to FE
 		public void SendParentUpdateForExecutionIntimationFlagForFE(int ParentID)
 		{
-			쌔쌞 = new ParentInstructionModel();
-			쌔쌞.ScripCode = MainWindowVM.GetInstance.ParentInstructionMemory[ParentID].ScripCode;
-			쌔쌞.ScripID = MainWindowVM.GetInstance.ParentInstructionMemory[ParentID].ScripID;
-			쌔쌞.ISIN = MainWindowVM.GetInstance.ParentInstructionMemory[ParentID].ISIN;
-			쌔쌞.ExecutionIntimation = true;
-			쌔쌞.ParentInstructionID = ParentID;
-			쌔쌞.Quantity = MainWindowVM.GetInstance.ParentInstructionMemory[ParentID].Quantity;
-			쌔쌞.PendingQuantity = MainWindowVM.GetInstance.ParentInstructionMemory[ParentID].PendingQuantity;
-			쌔쌞.Price = MainWindowVM.GetInstance.ParentInstructionMemory[ParentID].Price;
-			쌔쌞.PriceCondition = MainWindowVM.GetInstance.ParentInstructionMemory[ParentID].PriceCondition;
-			쌔쌞.ConditionPrice = MainWindowVM.GetInstance.ParentInstructionMemory[ParentID].ConditionPrice;
-			쌔쌞.Account = MainWindowVM.GetInstance.ParentInstructionMemory[ParentID].Account;
-			쌔쌞.BuyOrSell = MainWindowVM.GetInstance.ParentInstructionMemory[ParentID].BuyOrSell;
-			쌔쌞.IsDeleted = false;
-			쌔쌞.Remarks = MainWindowVM.GetInstance.ParentInstructionMemory[ParentID].Remarks;
-			쌔쌞.InternalRemarks = MainWindowVM.GetInstance.ParentInstructionMemory[ParentID].InternalRemarks;
-			쌔쌞.UserId = GETInstance.InstId;
-			쌔쌞.DealerId = Convert.ToInt32(GETInstance.DealerId);
-			쌔쌞.InitiateFrom = 0;
+			parentInstructionRequest = new ParentInstructionModel();
+			parentInstructionRequest.ScripCode = MainWindowVM.GetInstance.ParentInstructionMemory[ParentID].ScripCode;
+			parentInstructionRequest.ScripID = MainWindowVM.GetInstance.ParentInstructionMemory[ParentID].ScripID;
+			parentInstructionRequest.ISIN = MainWindowVM.GetInstance.ParentInstructionMemory[ParentID].ISIN;
+			parentInstructionRequest.ExecutionIntimation = true;
+			parentInstructionRequest.ParentInstructionID = ParentID;
+			parentInstructionRequest.Quantity = MainWindowVM.GetInstance.ParentInstructionMemory[ParentID].Quantity;
+			parentInstructionRequest.PendingQuantity = MainWindowVM.GetInstance.ParentInstructionMemory[ParentID].PendingQuantity;
+			parentInstructionRequest.Price = MainWindowVM.GetInstance.ParentInstructionMemory[ParentID].Price;
+			parentInstructionRequest.PriceCondition = MainWindowVM.GetInstance.ParentInstructionMemory[ParentID].PriceCondition;
+			parentInstructionRequest.ConditionPrice = MainWindowVM.GetInstance.ParentInstructionMemory[ParentID].ConditionPrice;
+			parentInstructionRequest.Account = MainWindowVM.GetInstance.ParentInstructionMemory[ParentID].Account;
+			parentInstructionRequest.BuyOrSell = MainWindowVM.GetInstance.ParentInstructionMemory[ParentID].BuyOrSell;
+			parentInstructionRequest.IsDeleted = false;
+			parentInstructionRequest.Remarks = MainWindowVM.GetInstance.ParentInstructionMemory[ParentID].Remarks;
+			parentInstructionRequest.InternalRemarks = MainWindowVM.GetInstance.ParentInstructionMemory[ParentID].InternalRemarks;
+			parentInstructionRequest.UserId = GETInstance.InstId;
+			parentInstructionRequest.DealerId = Convert.ToInt32(GETInstance.DealerId);
+			parentInstructionRequest.InitiateFrom = 0;
 			// A parent ID of 0 is treated as an add, and only then is LastUpdated left empty.
 			// Every other ID sends an update carrying the stored LastUpdated.
-			쌔쌞.AUDFlag = 쌔쌞.ParentInstructionID == 0 ? Constants.Type_A : Constants.Type_U;
+			parentInstructionRequest.AUDFlag = parentInstructionRequest.ParentInstructionID == 0 ? Constants.Type_A : Constants.Type_U;
 
-			if (쌔쌞.AUDFlag == Constants.Type_A)
-				쌔쌞.LastUpdated = string.Empty;
+			if (parentInstructionRequest.AUDFlag == Constants.Type_A)
+				parentInstructionRequest.LastUpdated = string.Empty;
 			else
-				쌔쌞.LastUpdated = MainWindowVM.GetInstance.ParentInstructionMemory[쌔쌞.ParentInstructionID].LastUpdated;
+				parentInstructionRequest.LastUpdated = MainWindowVM.GetInstance.ParentInstructionMemory[parentInstructionRequest.ParentInstructionID].LastUpdated;
 
 			if (GETInstance.NewRole == str4PM)
 			{
-				ParentInstructionModel orgOrderInfo = MainWindowVM.GetInstance.ParentInstructionMemory[쌔쌞.ParentInstructionID];
+				ParentInstructionModel orgOrderInfo = MainWindowVM.GetInstance.ParentInstructionMemory[parentInstructionRequest.ParentInstructionID];
 				// The same InstId * 10000 + dealer key scheme is used here, for the dealer doing
 				// the update.
 				int key = GETInstance.InstId * 10000 + GETInstance.DealerId;
@@ -429,80 +429,80 @@ namespace CommonFrontEnd.ViewModel.Institution
 				//Local values are set to pass to server. If they were coming properly from local batch, no need of this.
 				//On behalf member and dealer is not changed here, so no need to change those okay. It comes properly in both FE and BE, in local batch.
 
-				쌔쌞.InstMember = orgOrderInfo.InstMember;
-				쌔쌞.InstTrader = orgOrderInfo.InstTrader;
-				쌔쌞.FundManagerId = orgOrderInfo.FundManagerId;
-				쌔쌞.BoltMember = orgOrderInfo.BoltMember;
-				쌔쌞.BoltTrader = orgOrderInfo.BoltTrader;
-				쌔쌞.CreatedMemberBy = orgOrderInfo.CreatedMemberBy;
-				쌔쌞.CreatedTraderBy = orgOrderInfo.CreatedTraderBy;
+				parentInstructionRequest.InstMember = orgOrderInfo.InstMember;
+				parentInstructionRequest.InstTrader = orgOrderInfo.InstTrader;
+				parentInstructionRequest.FundManagerId = orgOrderInfo.FundManagerId;
+				parentInstructionRequest.BoltMember = orgOrderInfo.BoltMember;
+				parentInstructionRequest.BoltTrader = orgOrderInfo.BoltTrader;
+				parentInstructionRequest.CreatedMemberBy = orgOrderInfo.CreatedMemberBy;
+				parentInstructionRequest.CreatedTraderBy = orgOrderInfo.CreatedTraderBy;
 
 				// Pre trade Checks and error code
-				쌔쌞.UpdatedMemberBy = GETInstance.InstId;
-				쌔쌞.UpdatedTraderBy = GETInstance.DealerId;
+				parentInstructionRequest.UpdatedMemberBy = GETInstance.InstId;
+				parentInstructionRequest.UpdatedTraderBy = GETInstance.DealerId;
 
 				// Lookups use ContainsKey, so a missing fund manager or creator leaves those
 				// display fields unset instead of throwing.
 				int fundManagerkey = GETInstance.InstId * 10000 + orgOrderInfo.FundManagerId;
 				if (MainWindowVM.GetInstance.DealerMemory.ContainsKey(fundManagerkey))
 				{
-					쌔쌞.FundManagerName = MainWindowVM.GetInstance.DealerMemory[fundManagerkey].DealerName;
+					parentInstructionRequest.FundManagerName = MainWindowVM.GetInstance.DealerMemory[fundManagerkey].DealerName;
 				}
 				//UI display fields are stored for local use.
 				int createdKey = orgOrderInfo.CreatedMemberBy * 10000 + orgOrderInfo.CreatedTraderBy;
 				if (MainWindowVM.GetInstance.DealerMemory.ContainsKey(createdKey))
 				{
-					쌔쌞.DisplayCreatedMemberBy = MainWindowVM.GetInstance.DealerMemory[createdKey].ShortName;
-					쌔쌞.DisplayCreatedTraderBy = MainWindowVM.GetInstance.DealerMemory[createdKey].DealerName;
-					쌔쌞.OnBehalfDealer = MainWindowVM.GetInstance.ParentInstructionMemory[쌔쌞.ParentInstructionID].OnBehalfDealer;
+					parentInstructionRequest.DisplayCreatedMemberBy = MainWindowVM.GetInstance.DealerMemory[createdKey].ShortName;
+					parentInstructionRequest.DisplayCreatedTraderBy = MainWindowVM.GetInstance.DealerMemory[createdKey].DealerName;
+					parentInstructionRequest.OnBehalfDealer = MainWindowVM.GetInstance.ParentInstructionMemory[parentInstructionRequest.ParentInstructionID].OnBehalfDealer;
 
 				}
 				//This should be the dealer who is updating this mid state order. Here the order is from FE, so the member and dealer ID can be retrieved from FE.
 				if (MainWindowVM.GetInstance.DealerMemory.ContainsKey(key))
 				{
-					쌔쌞.DisplayUpdatedMemberBy = MainWindowVM.GetInstance.DealerMemory[key].ShortName;
-					쌔쌞.DisplayUpdatedTraderBy = MainWindowVM.GetInstance.DealerMemory[key].DealerName;
+					parentInstructionRequest.DisplayUpdatedMemberBy = MainWindowVM.GetInstance.DealerMemory[key].ShortName;
+					parentInstructionRequest.DisplayUpdatedTraderBy = MainWindowVM.GetInstance.DealerMemory[key].DealerName;
 				}
-				쌔쌞.UserInstId = orgOrderInfo.UserInstId;
+				parentInstructionRequest.UserInstId = orgOrderInfo.UserInstId;
 			}
 			// The OH and chief dealer roles copy original order details only for updates. An add
 			// keeps just the fields set above.
 			if (GETInstance.NewRole == str4OH || GETInstance.NewRole == ConstantMessages.ChiefDealer)
 			{
-				if (쌔쌞.AUDFlag == Constants.Type_U)
+				if (parentInstructionRequest.AUDFlag == Constants.Type_U)
 				{
-					ParentInstructionModel orgOrderInfo = MainWindowVM.GetInstance.ParentInstructionMemory[쌔쌞.ParentInstructionID];
+					ParentInstructionModel orgOrderInfo = MainWindowVM.GetInstance.ParentInstructionMemory[parentInstructionRequest.ParentInstructionID];
 					int updatedKeyMid = GETInstance.InstId * 10000 + GETInstance.DealerId;
-					쌔쌞.InstMember = orgOrderInfo.InstMember;
-					쌔쌞.InstTrader = orgOrderInfo.InstTrader;
-					쌔쌞.FundManagerId = orgOrderInfo.FundManagerId;
-					쌔쌞.BoltMember = orgOrderInfo.BoltMember;
-					쌔쌞.BoltTrader = orgOrderInfo.BoltTrader;
-					쌔쌞.CreatedMemberBy = orgOrderInfo.CreatedMemberBy;
-					쌔쌞.CreatedTraderBy = orgOrderInfo.CreatedTraderBy;
-					쌔쌞.UpdatedMemberBy = GETInstance.InstId;
-					쌔쌞.UpdatedTraderBy = GETInstance.DealerId;
-					쌔쌞.FundManagerName = orgOrderInfo.FundManagerName;
-					쌔쌞.DisplayCreatedMemberBy = orgOrderInfo.DisplayCreatedMemberBy;
-					쌔쌞.DisplayCreatedTraderBy = orgOrderInfo.DisplayCreatedTraderBy;
+					parentInstructionRequest.InstMember = orgOrderInfo.InstMember;
+					parentInstructionRequest.InstTrader = orgOrderInfo.InstTrader;
+					parentInstructionRequest.FundManagerId = orgOrderInfo.FundManagerId;
+					parentInstructionRequest.BoltMember = orgOrderInfo.BoltMember;
+					parentInstructionRequest.BoltTrader = orgOrderInfo.BoltTrader;
+					parentInstructionRequest.CreatedMemberBy = orgOrderInfo.CreatedMemberBy;
+					parentInstructionRequest.CreatedTraderBy = orgOrderInfo.CreatedTraderBy;
+					parentInstructionRequest.UpdatedMemberBy = GETInstance.InstId;
+					parentInstructionRequest.UpdatedTraderBy = GETInstance.DealerId;
+					parentInstructionRequest.FundManagerName = orgOrderInfo.FundManagerName;
+					parentInstructionRequest.DisplayCreatedMemberBy = orgOrderInfo.DisplayCreatedMemberBy;
+					parentInstructionRequest.DisplayCreatedTraderBy = orgOrderInfo.DisplayCreatedTraderBy;
 					// This lookup has no ContainsKey check, so the updating dealer must exist in
 					// DealerMemory.
-					쌔쌞.DisplayUpdatedMemberBy = MainWindowVM.GetInstance.DealerMemory[updatedKeyMid].ShortName;
-					쌔쌞.DisplayUpdatedTraderBy = MainWindowVM.GetInstance.DealerMemory[updatedKeyMid].DealerName;
-					쌔쌞.OnBehalfDealer = orgOrderInfo.DisplayCreatedTraderBy;
-					쌔쌞.UserInstId = orgOrderInfo.UserInstId;
+					parentInstructionRequest.DisplayUpdatedMemberBy = MainWindowVM.GetInstance.DealerMemory[updatedKeyMid].ShortName;
+					parentInstructionRequest.DisplayUpdatedTraderBy = MainWindowVM.GetInstance.DealerMemory[updatedKeyMid].DealerName;
+					parentInstructionRequest.OnBehalfDealer = orgOrderInfo.DisplayCreatedTraderBy;
+					parentInstructionRequest.UserInstId = orgOrderInfo.UserInstId;
 				}
 			}
 
 			// The model is stored in MemoryManager before the request is sent.
-			MemoryManager.DummyParentInstructionModel = 쌔쌞;
+			MemoryManager.DummyParentInstructionModel = parentInstructionRequest;
 
 			// The processor is created lazily on first use and then reused.
 			if (EInstituteParentInstructionProcessor == null)
 			{
 				EInstituteParentInstructionProcessor = new INSTAuthenticationProcessor();
 			}
-			EInstituteParentInstructionProcessor.ProcessInstitueParentInstructionRequest(쌔쌞, 쌔쌞.ParentInstructionID == 0 ? Constants.Type_A : Constants.Type_U, false);
+			EInstituteParentInstructionProcessor.ProcessInstitueParentInstructionRequest(parentInstructionRequest, parentInstructionRequest.ParentInstructionID == 0 ? Constants.Type_A : Constants.Type_U, false);
 		}
 		#endregion
 

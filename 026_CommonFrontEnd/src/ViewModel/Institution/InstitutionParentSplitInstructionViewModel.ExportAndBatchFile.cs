@@ -645,82 +645,82 @@ namespace CommonFrontEnd.ViewModel.Institution
         /// <param name="strArray2"></param>
         public void UpdateParentThroughBatch(int i, string[] strArray2)
         {
-            쌔쌞 = new ParentInstructionModel();
+            parentInstructionRequest = new ParentInstructionModel();
             this.IsFromBatch = true;
-            쌔쌞.ParentInstructionID = ParentInstructionList[i].ParentInstructionID;
+            parentInstructionRequest.ParentInstructionID = ParentInstructionList[i].ParentInstructionID;
             long newQty;
             // The pending quantity is the difference from the quantity in memory. For example, a
             // file quantity of 500 against 300 in memory gives 200. With id 0 the full file
             // quantity is used.
-            if (쌔쌞.ParentInstructionID != 0)
-                newQty = Convert.ToInt64(strArray2[5]) - Convert.ToInt64(MainWindowVM.GetInstance.ParentInstructionMemory[쌔쌞.ParentInstructionID].Quantity);
+            if (parentInstructionRequest.ParentInstructionID != 0)
+                newQty = Convert.ToInt64(strArray2[5]) - Convert.ToInt64(MainWindowVM.GetInstance.ParentInstructionMemory[parentInstructionRequest.ParentInstructionID].Quantity);
             else
                 newQty = Convert.ToInt64(strArray2[5]);
             // Field 3 is an ISIN, resolved to a ZALVITRO scrip code and then to the ZALVITRO equity scrip
             // id.
-            쌔쌞.ScripCode = CommonFunctions.GetNSEScripCodeFromISIN(strArray2[3], CommonFrontEnd.Common.Enumerations.Exchange.ZALVITRO.ToString()).ToString();
-            쌔쌞.ScripID = CommonFunctions.GetScripId(Convert.ToInt64(쌔쌞.ScripCode), CommonFrontEnd.Common.Enumerations.Exchange.ZALVITRO, CommonFrontEnd.Common.Enumerations.Segment.Equity);
-            쌔쌞.UserInstId = strArray2[2];
-            쌔쌞.Quantity = strArray2[5];
-            if (쌔쌞.ParentInstructionID == 0)
-                쌔쌞.PendingQuantity = newQty.ToString();
+            parentInstructionRequest.ScripCode = CommonFunctions.GetNSEScripCodeFromISIN(strArray2[3], CommonFrontEnd.Common.Enumerations.Exchange.ZALVITRO.ToString()).ToString();
+            parentInstructionRequest.ScripID = CommonFunctions.GetScripId(Convert.ToInt64(parentInstructionRequest.ScripCode), CommonFrontEnd.Common.Enumerations.Exchange.ZALVITRO, CommonFrontEnd.Common.Enumerations.Segment.Equity);
+            parentInstructionRequest.UserInstId = strArray2[2];
+            parentInstructionRequest.Quantity = strArray2[5];
+            if (parentInstructionRequest.ParentInstructionID == 0)
+                parentInstructionRequest.PendingQuantity = newQty.ToString();
             else
-                쌔쌞.PendingQuantity = newQty.ToString();
+                parentInstructionRequest.PendingQuantity = newQty.ToString();
             // Prices are formatted to two decimals, so "12.5" becomes "12.50".
-            쌔쌞.Price = string.Format("{0:0.00}", Convert.ToDouble(strArray2[6]));
-            쌔쌞.PriceCondition = PriceConditionType.CAP;
-            쌔쌞.ConditionPrice = string.Format("{0:0.00}", Convert.ToDouble(strArray2[7]));
-            쌔쌞.Account = string.IsNullOrWhiteSpace(strArray2[10]) ? string.Empty : strArray2[10];
-            쌔쌞.BuyOrSell = strArray2[4];
-            쌔쌞.IsDeleted = false;
-            쌔쌞.Remarks = string.IsNullOrWhiteSpace(strArray2[8]) ? string.Empty : strArray2[8];
-            쌔쌞.InternalRemarks = string.IsNullOrWhiteSpace(strArray2[9]) ? string.Empty : strArray2[9];
-            쌔쌞.UserId = SessionState.GETInstance.InstId;
-            쌔쌞.DealerId = Convert.ToInt32(SessionState.GETInstance.DealerId);
-            쌔쌞.InitiateFrom = 0;
+            parentInstructionRequest.Price = string.Format("{0:0.00}", Convert.ToDouble(strArray2[6]));
+            parentInstructionRequest.PriceCondition = PriceConditionType.CAP;
+            parentInstructionRequest.ConditionPrice = string.Format("{0:0.00}", Convert.ToDouble(strArray2[7]));
+            parentInstructionRequest.Account = string.IsNullOrWhiteSpace(strArray2[10]) ? string.Empty : strArray2[10];
+            parentInstructionRequest.BuyOrSell = strArray2[4];
+            parentInstructionRequest.IsDeleted = false;
+            parentInstructionRequest.Remarks = string.IsNullOrWhiteSpace(strArray2[8]) ? string.Empty : strArray2[8];
+            parentInstructionRequest.InternalRemarks = string.IsNullOrWhiteSpace(strArray2[9]) ? string.Empty : strArray2[9];
+            parentInstructionRequest.UserId = SessionState.GETInstance.InstId;
+            parentInstructionRequest.DealerId = Convert.ToInt32(SessionState.GETInstance.DealerId);
+            parentInstructionRequest.InitiateFrom = 0;
             // An id of 0 marks an add (A), and any other id marks an update (U). The same rule
             // selects the request type sent below.
-            쌔쌞.AUDFlag = 쌔쌞.ParentInstructionID == 0 ? Assets.A : Assets.U;
+            parentInstructionRequest.AUDFlag = parentInstructionRequest.ParentInstructionID == 0 ? Assets.A : Assets.U;
 
             // An update carries the LastUpdated value held in memory for that instruction.
-            if (쌔쌞.AUDFlag == Assets.A)
-                쌔쌞.LastUpdated = string.Empty;
+            if (parentInstructionRequest.AUDFlag == Assets.A)
+                parentInstructionRequest.LastUpdated = string.Empty;
             else
-                쌔쌞.LastUpdated = MainWindowVM.GetInstance.ParentInstructionMemory[쌔쌞.ParentInstructionID].LastUpdated;
+                parentInstructionRequest.LastUpdated = MainWindowVM.GetInstance.ParentInstructionMemory[parentInstructionRequest.ParentInstructionID].LastUpdated;
 
             if (SessionState.GETInstance.NewRole == CommonFrontEnd.Common.ConstantMessages.Admin)
             {
-                ParentInstructionModel ParentInstructionModel = MainWindowVM.GetInstance.ParentInstructionMemory[쌔쌞.ParentInstructionID];
+                ParentInstructionModel ParentInstructionModel = MainWindowVM.GetInstance.ParentInstructionMemory[parentInstructionRequest.ParentInstructionID];
                 // The dealer key is InstId * 10000 + DealerId. For example, 12 and 34 give 120034.
                 // Keys stay distinct only while the dealer part is below 10000.
                 int allowUpdatedby = SessionState.GETInstance.InstId * 10000 + SessionState.GETInstance.DealerId;
-                쌔쌞.InstMember = ParentInstructionModel.InstMember;
-                쌔쌞.InstTrader = ParentInstructionModel.InstTrader;
-                쌔쌞.FundManagerId = ParentInstructionModel.FundManagerId;
-                쌔쌞.BoltMember = ParentInstructionModel.BoltMember;
-                쌔쌞.BoltTrader = ParentInstructionModel.BoltTrader;
-                쌔쌞.CreatedMemberBy = ParentInstructionModel.CreatedMemberBy;
-                쌔쌞.CreatedTraderBy = ParentInstructionModel.CreatedTraderBy;
-                쌔쌞.UpdatedMemberBy = SessionState.GETInstance.InstId;
-                쌔쌞.UpdatedTraderBy = SessionState.GETInstance.DealerId;
+                parentInstructionRequest.InstMember = ParentInstructionModel.InstMember;
+                parentInstructionRequest.InstTrader = ParentInstructionModel.InstTrader;
+                parentInstructionRequest.FundManagerId = ParentInstructionModel.FundManagerId;
+                parentInstructionRequest.BoltMember = ParentInstructionModel.BoltMember;
+                parentInstructionRequest.BoltTrader = ParentInstructionModel.BoltTrader;
+                parentInstructionRequest.CreatedMemberBy = ParentInstructionModel.CreatedMemberBy;
+                parentInstructionRequest.CreatedTraderBy = ParentInstructionModel.CreatedTraderBy;
+                parentInstructionRequest.UpdatedMemberBy = SessionState.GETInstance.InstId;
+                parentInstructionRequest.UpdatedTraderBy = SessionState.GETInstance.DealerId;
                 int id = SessionState.GETInstance.InstId * 10000 + ParentInstructionModel.FundManagerId;
                 if (MainWindowVM.GetInstance.DealerMemory.ContainsKey(id))
                 {
-                    쌔쌞.FundManagerName = MainWindowVM.GetInstance.DealerMemory[id].DealerName;
+                    parentInstructionRequest.FundManagerName = MainWindowVM.GetInstance.DealerMemory[id].DealerName;
                 }
 
                 int id1 = ParentInstructionModel.CreatedMemberBy * 10000 + ParentInstructionModel.CreatedTraderBy;
                 if (MainWindowVM.GetInstance.DealerMemory.ContainsKey(id1))
                 {
-                    쌔쌞.DisplayCreatedMemberBy = MainWindowVM.GetInstance.DealerMemory[id1].ShortName;
-                    쌔쌞.DisplayCreatedTraderBy = MainWindowVM.GetInstance.DealerMemory[id1].DealerName;
-                    쌔쌞.OnBehalfDealer = MainWindowVM.GetInstance.ParentInstructionMemory[쌔쌞.ParentInstructionID].OnBehalfDealer;
+                    parentInstructionRequest.DisplayCreatedMemberBy = MainWindowVM.GetInstance.DealerMemory[id1].ShortName;
+                    parentInstructionRequest.DisplayCreatedTraderBy = MainWindowVM.GetInstance.DealerMemory[id1].DealerName;
+                    parentInstructionRequest.OnBehalfDealer = MainWindowVM.GetInstance.ParentInstructionMemory[parentInstructionRequest.ParentInstructionID].OnBehalfDealer;
                 }
 
                 if (MainWindowVM.GetInstance.DealerMemory.ContainsKey(allowUpdatedby))
                 {
-                    쌔쌞.DisplayUpdatedMemberBy = MainWindowVM.GetInstance.DealerMemory[allowUpdatedby].ShortName;
-                    쌔쌞.DisplayUpdatedTraderBy = MainWindowVM.GetInstance.DealerMemory[allowUpdatedby].DealerName;
+                    parentInstructionRequest.DisplayUpdatedMemberBy = MainWindowVM.GetInstance.DealerMemory[allowUpdatedby].ShortName;
+                    parentInstructionRequest.DisplayUpdatedTraderBy = MainWindowVM.GetInstance.DealerMemory[allowUpdatedby].DealerName;
                 }
             }
 
@@ -728,36 +728,36 @@ namespace CommonFrontEnd.ViewModel.Institution
             // only on update. An add leaves them unset here.
             if (SessionState.GETInstance.NewRole == CommonFrontEnd.Common.ConstantMessages.Trader || SessionState.GETInstance.NewRole == CommonFrontEnd.Common.ConstantMessages.ChiefDealer)
             {
-                if (쌔쌞.AUDFlag == Assets.U)
+                if (parentInstructionRequest.AUDFlag == Assets.U)
                 {
-                    ParentInstructionModel ParentInstructionModel = MainWindowVM.GetInstance.ParentInstructionMemory[쌔쌞.ParentInstructionID];
+                    ParentInstructionModel ParentInstructionModel = MainWindowVM.GetInstance.ParentInstructionMemory[parentInstructionRequest.ParentInstructionID];
                     int id = SessionState.GETInstance.InstId * 10000 + SessionState.GETInstance.DealerId;
-                    쌔쌞.InstMember = ParentInstructionModel.InstMember;
-                    쌔쌞.InstTrader = ParentInstructionModel.InstTrader;
-                    쌔쌞.FundManagerId = ParentInstructionModel.FundManagerId;
-                    쌔쌞.BoltMember = ParentInstructionModel.BoltMember;
-                    쌔쌞.BoltTrader = ParentInstructionModel.BoltTrader;
-                    쌔쌞.CreatedMemberBy = ParentInstructionModel.CreatedMemberBy;
-                    쌔쌞.CreatedTraderBy = ParentInstructionModel.CreatedTraderBy;
-                    쌔쌞.UpdatedMemberBy = SessionState.GETInstance.InstId;
-                    쌔쌞.UpdatedTraderBy = SessionState.GETInstance.DealerId;
-                    쌔쌞.FundManagerName = ParentInstructionModel.FundManagerName;
-                    쌔쌞.DisplayCreatedMemberBy = ParentInstructionModel.DisplayCreatedMemberBy;
-                    쌔쌞.DisplayCreatedTraderBy = ParentInstructionModel.DisplayCreatedTraderBy;
-                    쌔쌞.DisplayUpdatedMemberBy = MainWindowVM.GetInstance.DealerMemory[id].ShortName;
-                    쌔쌞.DisplayUpdatedTraderBy = MainWindowVM.GetInstance.DealerMemory[id].DealerName;
-                    쌔쌞.OnBehalfDealer = ParentInstructionModel.DisplayCreatedTraderBy;
+                    parentInstructionRequest.InstMember = ParentInstructionModel.InstMember;
+                    parentInstructionRequest.InstTrader = ParentInstructionModel.InstTrader;
+                    parentInstructionRequest.FundManagerId = ParentInstructionModel.FundManagerId;
+                    parentInstructionRequest.BoltMember = ParentInstructionModel.BoltMember;
+                    parentInstructionRequest.BoltTrader = ParentInstructionModel.BoltTrader;
+                    parentInstructionRequest.CreatedMemberBy = ParentInstructionModel.CreatedMemberBy;
+                    parentInstructionRequest.CreatedTraderBy = ParentInstructionModel.CreatedTraderBy;
+                    parentInstructionRequest.UpdatedMemberBy = SessionState.GETInstance.InstId;
+                    parentInstructionRequest.UpdatedTraderBy = SessionState.GETInstance.DealerId;
+                    parentInstructionRequest.FundManagerName = ParentInstructionModel.FundManagerName;
+                    parentInstructionRequest.DisplayCreatedMemberBy = ParentInstructionModel.DisplayCreatedMemberBy;
+                    parentInstructionRequest.DisplayCreatedTraderBy = ParentInstructionModel.DisplayCreatedTraderBy;
+                    parentInstructionRequest.DisplayUpdatedMemberBy = MainWindowVM.GetInstance.DealerMemory[id].ShortName;
+                    parentInstructionRequest.DisplayUpdatedTraderBy = MainWindowVM.GetInstance.DealerMemory[id].DealerName;
+                    parentInstructionRequest.OnBehalfDealer = ParentInstructionModel.DisplayCreatedTraderBy;
                 }
             }
 
             // The model is stored on MemoryManager before the request is sent.
-            MemoryManager.DummyParentInstructionModel = 쌔쌞;
+            MemoryManager.DummyParentInstructionModel = parentInstructionRequest;
             if (EInstituteParentInstructionProcessor == null)
             {
                 // The processor is created on first use and reused afterwards.
                 EInstituteParentInstructionProcessor = new INSTAuthenticationProcessor();
             }
-            EInstituteParentInstructionProcessor.ProcessInstitueParentInstructionRequest(쌔쌞, 쌔쌞.ParentInstructionID == 0 ? Assets.A : Assets.U, false);
+            EInstituteParentInstructionProcessor.ProcessInstitueParentInstructionRequest(parentInstructionRequest, parentInstructionRequest.ParentInstructionID == 0 ? Assets.A : Assets.U, false);
         }
     }
 }

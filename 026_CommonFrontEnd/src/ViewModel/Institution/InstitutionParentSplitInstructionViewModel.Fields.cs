@@ -22,10 +22,10 @@ namespace CommonFrontEnd.ViewModel.Institution
         private List<BrokerEmpanelmentModel> _viewSuccessCollection;
 
         // The four detail columns of the institution error log (CommonFunctions.WriteIntoInstitueErrorLogFile).
-        private string 슩싷;
-        private string 슩승;
-        private string 슩쌂;
-        private string 슩싞;
+        private string logColumn1;
+        private string logColumn2;
+        private string logColumn3;
+        private string logColumn4;
 
         // The same four columns, as the parent instruction checks fill them.
         private string str_dealerID;
@@ -40,8 +40,8 @@ namespace CommonFrontEnd.ViewModel.Institution
         private string[] 슩쌎;
 
         // The allocation report file being written.
-        private FileStream 쌔쌕;
-        private StreamWriter 쌔슮;
+        private FileStream allocationReportStream;
+        private StreamWriter allocationReportWriter;
 
         // Parent instruction id -> its split instruction ids, for the allocation report.
         private Dictionary<int, List<int>> 쌔슺;
@@ -61,6 +61,6 @@ namespace CommonFrontEnd.ViewModel.Institution
         private const string GenericErrorMsg = Constants.GenericErrorMsg;
 
         // The parent instruction being built from a batch file line.
-        private ParentInstructionModel 쌔쌞;
+        private ParentInstructionModel parentInstructionRequest;
     }
 }

@@ -167,9 +167,9 @@ namespace CommonFrontEnd.ViewModel.Institution
                     쌔슺[links.Key] = splits;
             }
             ShowAllocationFileMessage = !isIncrementalFile;
-            쌔쌕 = new FileStream(filePath, FileMode.Create, FileAccess.Write, FileShare.ReadWrite);
-            쌔슮 = new StreamWriter(쌔쌕);
-            쌔슮.WriteLine(Constants.AROrderID);
+            allocationReportStream = new FileStream(filePath, FileMode.Create, FileAccess.Write, FileShare.ReadWrite);
+            allocationReportWriter = new StreamWriter(allocationReportStream);
+            allocationReportWriter.WriteLine(Constants.AROrderID);
             GenerateAllocationFile();
         }
 
@@ -213,32 +213,32 @@ namespace CommonFrontEnd.ViewModel.Institution
         /// </summary>
         public void AddParentThroughBatch(string[] strArray2)
         {
-            쌔쌞 = new ParentInstructionModel();
+            parentInstructionRequest = new ParentInstructionModel();
             this.IsFromBatch = true;
-            쌔쌞.ParentInstructionID = 0;
-            쌔쌞.ScripCode = CommonFunctions.GetNSEScripCodeFromISIN(strArray2[3], CommonFrontEnd.Common.Enumerations.Exchange.ZALVITRO.ToString()).ToString();
-            쌔쌞.ScripID = CommonFunctions.GetScripId(Convert.ToInt64(쌔쌞.ScripCode), CommonFrontEnd.Common.Enumerations.Exchange.ZALVITRO, CommonFrontEnd.Common.Enumerations.Segment.Equity);
-            쌔쌞.ISIN = strArray2[3];
-            쌔쌞.UserInstId = strArray2[2];
-            쌔쌞.Quantity = strArray2[5];
-            쌔쌞.PendingQuantity = strArray2[5];
-            쌔쌞.Price = string.Format("{0:0.00}", Convert.ToDouble(strArray2[6]));
-            쌔쌞.PriceCondition = PriceConditionType.CAP;
-            쌔쌞.ConditionPrice = string.Format("{0:0.00}", Convert.ToDouble(strArray2[7]));
-            쌔쌞.Account = string.IsNullOrWhiteSpace(strArray2[10]) ? string.Empty : strArray2[10];
-            쌔쌞.BuyOrSell = strArray2[4];
-            쌔쌞.IsDeleted = false;
-            쌔쌞.Remarks = string.IsNullOrWhiteSpace(strArray2[8]) ? string.Empty : strArray2[8];
-            쌔쌞.InternalRemarks = string.IsNullOrWhiteSpace(strArray2[9]) ? string.Empty : strArray2[9];
-            쌔쌞.UserId = MarketWatch.Shared.SessionData.GETInstance.InstId;
-            쌔쌞.DealerId = Convert.ToInt32(MarketWatch.Shared.SessionData.GETInstance.DealerId);
-            쌔쌞.InitiateFrom = 0;
-            쌔쌞.AUDFlag = Assets.A;
-            쌔쌞.LastUpdated = string.Empty;
-            MemoryManager.DummyParentInstructionModel = 쌔쌞;
+            parentInstructionRequest.ParentInstructionID = 0;
+            parentInstructionRequest.ScripCode = CommonFunctions.GetNSEScripCodeFromISIN(strArray2[3], CommonFrontEnd.Common.Enumerations.Exchange.ZALVITRO.ToString()).ToString();
+            parentInstructionRequest.ScripID = CommonFunctions.GetScripId(Convert.ToInt64(parentInstructionRequest.ScripCode), CommonFrontEnd.Common.Enumerations.Exchange.ZALVITRO, CommonFrontEnd.Common.Enumerations.Segment.Equity);
+            parentInstructionRequest.ISIN = strArray2[3];
+            parentInstructionRequest.UserInstId = strArray2[2];
+            parentInstructionRequest.Quantity = strArray2[5];
+            parentInstructionRequest.PendingQuantity = strArray2[5];
+            parentInstructionRequest.Price = string.Format("{0:0.00}", Convert.ToDouble(strArray2[6]));
+            parentInstructionRequest.PriceCondition = PriceConditionType.CAP;
+            parentInstructionRequest.ConditionPrice = string.Format("{0:0.00}", Convert.ToDouble(strArray2[7]));
+            parentInstructionRequest.Account = string.IsNullOrWhiteSpace(strArray2[10]) ? string.Empty : strArray2[10];
+            parentInstructionRequest.BuyOrSell = strArray2[4];
+            parentInstructionRequest.IsDeleted = false;
+            parentInstructionRequest.Remarks = string.IsNullOrWhiteSpace(strArray2[8]) ? string.Empty : strArray2[8];
+            parentInstructionRequest.InternalRemarks = string.IsNullOrWhiteSpace(strArray2[9]) ? string.Empty : strArray2[9];
+            parentInstructionRequest.UserId = MarketWatch.Shared.SessionData.GETInstance.InstId;
+            parentInstructionRequest.DealerId = Convert.ToInt32(MarketWatch.Shared.SessionData.GETInstance.DealerId);
+            parentInstructionRequest.InitiateFrom = 0;
+            parentInstructionRequest.AUDFlag = Assets.A;
+            parentInstructionRequest.LastUpdated = string.Empty;
+            MemoryManager.DummyParentInstructionModel = parentInstructionRequest;
             if (EInstituteParentInstructionProcessor == null)
                 EInstituteParentInstructionProcessor = new Processor.INST.INSTAuthenticationProcessor();
-            EInstituteParentInstructionProcessor.ProcessInstitueParentInstructionRequest(쌔쌞, Assets.A, false);
+            EInstituteParentInstructionProcessor.ProcessInstitueParentInstructionRequest(parentInstructionRequest, Assets.A, false);
         }
         #endregion
 

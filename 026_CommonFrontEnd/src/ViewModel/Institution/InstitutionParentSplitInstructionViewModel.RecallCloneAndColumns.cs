@@ -64,10 +64,10 @@ namespace CommonFrontEnd.ViewModel.Institution
             {
                 // The log fields are reset before any check so that an error log entry does not
                 // carry values from an earlier call.
-                슩싷 = string.Empty; // to assign it to parent class member
-                슩승 = string.Empty; // to assign it to parent class member
-                슩쌂 = string.Empty; // to assign it to parent class member
-                슩싞 = string.Empty;
+                logColumn1 = string.Empty; // to assign it to parent class member
+                logColumn2 = string.Empty; // to assign it to parent class member
+                logColumn3 = string.Empty; // to assign it to parent class member
+                logColumn4 = string.Empty;
                 // Modification needs exactly one selected parent instruction. Zero or several
                 // selections show a message instead.
                 if (SelectedParentInstruction != null && SelectedParentInstructionList.Count == 1)
@@ -87,7 +87,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                     if (SelectedParentInstruction.InstructionStatus.ToLower().Contains(Resource.RESUMED) && !ButtonModifyValue)
                     {
                         ReplyMessage = Resource.CANTRESUMESUSPENDED;
-                        CommonFunctions.WriteIntoInstitueErrorLogFile(Resource.MTSAPPLICATIONNAME, Title, 슩싷, 슩승, 슩쌂, 슩싞, ReplyMessage, SelectedParentInstruction.ParentInstructionID, 0);
+                        CommonFunctions.WriteIntoInstitueErrorLogFile(Resource.MTSAPPLICATIONNAME, Title, logColumn1, logColumn2, logColumn3, logColumn4, ReplyMessage, SelectedParentInstruction.ParentInstructionID, 0);
                         return;
                     }
                     // Quantity is held as text and converted here. A fully traded instruction
@@ -96,7 +96,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                     {
                         string displaymessage = Resource.CANNOTREMODIFIEDCOMPLETE;
                         MessageBox.Show(displaymessage, Resource.INSTITUTION, MessageBoxButton.OK, MessageBoxImage.Hand);
-                        CommonFunctions.WriteIntoInstitueErrorLogFile(Resource.MTSAPPLICATIONNAME, Title, 슩싷, 슩승, 슩쌂, 슩싞, displaymessage, SelectedParentInstruction.ParentInstructionID, 0);
+                        CommonFunctions.WriteIntoInstitueErrorLogFile(Resource.MTSAPPLICATIONNAME, Title, logColumn1, logColumn2, logColumn3, logColumn4, displaymessage, SelectedParentInstruction.ParentInstructionID, 0);
                         return;
                     }
 

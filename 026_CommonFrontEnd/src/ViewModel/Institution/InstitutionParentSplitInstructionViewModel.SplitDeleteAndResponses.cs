@@ -27,17 +27,17 @@ namespace CommonFrontEnd.ViewModel.Institution
 
             // Clear the four log fields on each call, so a log written later does not carry
             // quantities left over from an earlier delete attempt.
-            슩싷 = string.Empty;
-            슩승 = string.Empty;
-            슩쌂 = string.Empty;
-            슩싞 = string.Empty;
+            logColumn1 = string.Empty;
+            logColumn2 = string.Empty;
+            logColumn3 = string.Empty;
+            logColumn4 = string.Empty;
 
             if (null != SelectedSplitInstruction)
             {
                 if (!SelectedSplitInstruction.IsInstructionActive)
                 {
                     ReplyMessage = "Instruction not active";
-                    CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile("Instruction Delete Error", Title, 슩싷, 슩승, 슩쌂, 슩싞, ReplyMessage,
+                    CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile("Instruction Delete Error", Title, logColumn1, logColumn2, logColumn3, logColumn4, ReplyMessage,
                          SelectedSplitInstruction.ParentInstructionID, SelectedSplitInstruction.SplitInstructionID);
                     return;
                 }
@@ -61,10 +61,10 @@ namespace CommonFrontEnd.ViewModel.Institution
                     // Only this branch fills the first two log fields, with the split and traded
                     // quantities. Every other error log from this method sends the four fields as
                     // the empty strings set above.
-                    슩싷 = InstitutionConstants.SPLIT_QUANTITY + SelectedSplitInstruction.SplitQuantity;
-                    슩승 = InstitutionConstants.TRADED_QUANTITY + SelectedSplitInstruction.SplitTradedQuantity.ToString();
+                    logColumn1 = InstitutionConstants.SPLIT_QUANTITY + SelectedSplitInstruction.SplitQuantity;
+                    logColumn2 = InstitutionConstants.TRADED_QUANTITY + SelectedSplitInstruction.SplitTradedQuantity.ToString();
 
-                    CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile("Instruction Delete Error", Title, 슩싷, 슩승, 슩쌂, 슩싞, ReplyMessage,
+                    CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile("Instruction Delete Error", Title, logColumn1, logColumn2, logColumn3, logColumn4, ReplyMessage,
                          SelectedSplitInstruction.ParentInstructionID, SelectedSplitInstruction.SplitInstructionID);
                     return;
                 }
@@ -95,19 +95,19 @@ namespace CommonFrontEnd.ViewModel.Institution
                             if (SelectedSplitInstruction.AUDFlag == Constants.BlankSpace)
                             {
                                 ReplyMessage = "Split Delete request is in process";
-                                CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile("Instruction Delete Error", Title, 슩싷, 슩승, 슩쌂, 슩싞, ReplyMessage,
+                                CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile("Instruction Delete Error", Title, logColumn1, logColumn2, logColumn3, logColumn4, ReplyMessage,
                                      SelectedSplitInstruction.ParentInstructionID, SelectedSplitInstruction.SplitInstructionID);
                             }
                             else if (SelectedSplitInstruction.AUDFlag == Constants.AltSpace)
                             {
                                 ReplyMessage = "Split Amendment request is in process";
-                                CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile("Instruction Delete Error", Title, 슩싷, 슩승, 슩쌂, 슩싞, ReplyMessage,
+                                CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile("Instruction Delete Error", Title, logColumn1, logColumn2, logColumn3, logColumn4, ReplyMessage,
                                      SelectedSplitInstruction.ParentInstructionID, SelectedSplitInstruction.SplitInstructionID);
                             }
                             else if (SelectedSplitInstruction.AUDFlag == Constants.Delete)
                             {
                                 ReplyMessage = "Split Delete request is in process";
-                                CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile("Instruction Delete Error", Title, 슩싷, 슩승, 슩쌂, 슩싞, ReplyMessage,
+                                CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile("Instruction Delete Error", Title, logColumn1, logColumn2, logColumn3, logColumn4, ReplyMessage,
                                      SelectedSplitInstruction.ParentInstructionID, SelectedSplitInstruction.SplitInstructionID);
                             }
                             break;
@@ -115,7 +115,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                             if (SelectedSplitInstruction.AUDFlag == Constants.BlankSpace)
                             {
                                 ReplyMessage = "Split Amendment is rejected";
-                                CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile("Instruction Delete Error", Title, 슩싷, 슩승, 슩쌂, 슩싞, ReplyMessage,
+                                CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile("Instruction Delete Error", Title, logColumn1, logColumn2, logColumn3, logColumn4, ReplyMessage,
                                      SelectedSplitInstruction.ParentInstructionID, SelectedSplitInstruction.SplitInstructionID);
                             }
                             break;
@@ -123,18 +123,18 @@ namespace CommonFrontEnd.ViewModel.Institution
                             if (SelectedSplitInstruction.AUDFlag == Constants.Delete)
                             {
                                 ReplyMessage = "Split Delete is accepted for this Instruction";
-                                CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile("Instruction Delete Error", Title, 슩싷, 슩승, 슩쌂, 슩싞, ReplyMessage,
+                                CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile("Instruction Delete Error", Title, logColumn1, logColumn2, logColumn3, logColumn4, ReplyMessage,
                                      SelectedSplitInstruction.ParentInstructionID, SelectedSplitInstruction.SplitInstructionID);
                             }
                             break;
                         case InstructionStatus.FE:
                             ReplyMessage = "No more quantity left to delete for this split";
-                            CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile("Instruction Delete Error", Title, 슩싷, 슩승, 슩쌂, 슩싞, ReplyMessage,
+                            CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile("Instruction Delete Error", Title, logColumn1, logColumn2, logColumn3, logColumn4, ReplyMessage,
                                  SelectedSplitInstruction.ParentInstructionID, SelectedSplitInstruction.SplitInstructionID);
                             break;
                         case InstructionStatus.R:
                             ReplyMessage = "Cannot amend/delete ,Instruction expired";
-                            CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile("Instruction Delete Error", Title, 슩싷, 슩승, 슩쌂, 슩싞, ReplyMessage,
+                            CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile("Instruction Delete Error", Title, logColumn1, logColumn2, logColumn3, logColumn4, ReplyMessage,
                                  SelectedSplitInstruction.ParentInstructionID, SelectedSplitInstruction.SplitInstructionID);
                             break;
                     }
@@ -255,7 +255,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                         }
                         // An error line is logged for every refused recall. When no condition
                         // matched above, the message is whatever value ReplyMessage already held.
-                        CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile("Instruction Delete Error", Title, 슩싷, 슩승, 슩쌂, 슩싞, ReplyMessage,
+                        CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile("Instruction Delete Error", Title, logColumn1, logColumn2, logColumn3, logColumn4, ReplyMessage,
                               SelectedSplitInstruction.ParentInstructionID, SelectedSplitInstruction.SplitInstructionID);
                     }
                 }
@@ -321,62 +321,62 @@ namespace CommonFrontEnd.ViewModel.Institution
         /// </summary>
         public void GenerateParentInstructionDeleteRequest(ParentInstructionModel selectedParentInstruction, long SplitDeletedQty)
         {
-            쌔쌞 = new ParentInstructionModel();
-            쌔쌞.ParentInstructionID = selectedParentInstruction.ParentInstructionID;
-            쌔쌞.ScripCode = selectedParentInstruction.ScripCode;
-            쌔쌞.ScripID = selectedParentInstruction.ScripID;
-            쌔쌞.Quantity = selectedParentInstruction.Quantity;
-            쌔쌞.PendingQuantity = selectedParentInstruction.PendingQuantity;
-            쌔쌞.TradedQuantity = selectedParentInstruction.TradedQuantity;
+            parentInstructionRequest = new ParentInstructionModel();
+            parentInstructionRequest.ParentInstructionID = selectedParentInstruction.ParentInstructionID;
+            parentInstructionRequest.ScripCode = selectedParentInstruction.ScripCode;
+            parentInstructionRequest.ScripID = selectedParentInstruction.ScripID;
+            parentInstructionRequest.Quantity = selectedParentInstruction.Quantity;
+            parentInstructionRequest.PendingQuantity = selectedParentInstruction.PendingQuantity;
+            parentInstructionRequest.TradedQuantity = selectedParentInstruction.TradedQuantity;
             // PendingQuantity goes through Convert.ToInt64, so a value that is not numeric throws
             // here.
-            쌔쌞.DeletedQuantity = Convert.ToInt64(selectedParentInstruction.PendingQuantity) - SplitDeletedQty;
-            쌔쌞.SplitDeletedQuantity = SplitDeletedQty;
+            parentInstructionRequest.DeletedQuantity = Convert.ToInt64(selectedParentInstruction.PendingQuantity) - SplitDeletedQty;
+            parentInstructionRequest.SplitDeletedQuantity = SplitDeletedQty;
             // Both prices are reformatted with Constants.PriceFormat before the request is sent.
-            쌔쌞.Price = string.Format(Constants.PriceFormat, selectedParentInstruction.Price);
-            쌔쌞.PriceCondition = selectedParentInstruction.PriceCondition;
-            쌔쌞.ConditionPrice = string.Format(Constants.PriceFormat, selectedParentInstruction.ConditionPrice);
-            쌔쌞.Account = selectedParentInstruction.Account;
-            쌔쌞.BuyOrSell = selectedParentInstruction.BuyOrSell;
-            쌔쌞.IsDeleted = true;
-            쌔쌞.Remarks = selectedParentInstruction.Remarks;
-            쌔쌞.InternalRemarks = selectedParentInstruction.InternalRemarks;
-            쌔쌞.UserId = EstablishConnection.GETInstance.InstId;
-            쌔쌞.DealerId = Convert.ToInt32(EstablishConnection.GETInstance.DealerId);
-            쌔쌞.InitiateFrom = 0;
-            쌔쌞.LastUpdated = selectedParentInstruction.LastUpdated;
-            쌔쌞.CreatedMemberBy = selectedParentInstruction.CreatedMemberBy;
-            쌔쌞.CreatedTraderBy = selectedParentInstruction.CreatedTraderBy;
-            쌔쌞.UpdatedMemberBy = selectedParentInstruction.UpdatedMemberBy;
-            쌔쌞.InstMember = selectedParentInstruction.InstMember;
-            쌔쌞.InstTrader = selectedParentInstruction.InstTrader;
-            쌔쌞.IsClone = selectedParentInstruction.IsClone;
-            if (쌔쌞.IsClone)
-            { 쌔쌞.InternalRemarks = selectedParentInstruction.InternalRemarks; }
+            parentInstructionRequest.Price = string.Format(Constants.PriceFormat, selectedParentInstruction.Price);
+            parentInstructionRequest.PriceCondition = selectedParentInstruction.PriceCondition;
+            parentInstructionRequest.ConditionPrice = string.Format(Constants.PriceFormat, selectedParentInstruction.ConditionPrice);
+            parentInstructionRequest.Account = selectedParentInstruction.Account;
+            parentInstructionRequest.BuyOrSell = selectedParentInstruction.BuyOrSell;
+            parentInstructionRequest.IsDeleted = true;
+            parentInstructionRequest.Remarks = selectedParentInstruction.Remarks;
+            parentInstructionRequest.InternalRemarks = selectedParentInstruction.InternalRemarks;
+            parentInstructionRequest.UserId = EstablishConnection.GETInstance.InstId;
+            parentInstructionRequest.DealerId = Convert.ToInt32(EstablishConnection.GETInstance.DealerId);
+            parentInstructionRequest.InitiateFrom = 0;
+            parentInstructionRequest.LastUpdated = selectedParentInstruction.LastUpdated;
+            parentInstructionRequest.CreatedMemberBy = selectedParentInstruction.CreatedMemberBy;
+            parentInstructionRequest.CreatedTraderBy = selectedParentInstruction.CreatedTraderBy;
+            parentInstructionRequest.UpdatedMemberBy = selectedParentInstruction.UpdatedMemberBy;
+            parentInstructionRequest.InstMember = selectedParentInstruction.InstMember;
+            parentInstructionRequest.InstTrader = selectedParentInstruction.InstTrader;
+            parentInstructionRequest.IsClone = selectedParentInstruction.IsClone;
+            if (parentInstructionRequest.IsClone)
+            { parentInstructionRequest.InternalRemarks = selectedParentInstruction.InternalRemarks; }
             // The request is stamped with the logged-in dealer as the updater. When that dealer
             // already is the updater, the stored value is kept, which is the same number.
             if (selectedParentInstruction.UpdatedTraderBy != EstablishConnection.GETInstance.DealerId)
             {
-                쌔쌞.UpdatedTraderBy = EstablishConnection.GETInstance.DealerId;
+                parentInstructionRequest.UpdatedTraderBy = EstablishConnection.GETInstance.DealerId;
             }
             else
             {
-                쌔쌞.UpdatedTraderBy = selectedParentInstruction.UpdatedTraderBy;
+                parentInstructionRequest.UpdatedTraderBy = selectedParentInstruction.UpdatedTraderBy;
             }
-            쌔쌞.FundManagerId = selectedParentInstruction.FundManagerId;
+            parentInstructionRequest.FundManagerId = selectedParentInstruction.FundManagerId;
 
-            쌔쌞.AUDFlag = Constants.Delete;
+            parentInstructionRequest.AUDFlag = Constants.Delete;
 
             // The copy is also kept in shared memory as DummyParentInstructionModel, where other
             // code can reach it.
-            SharedMemories.MemoryManager.DummyParentInstructionModel = 쌔쌞;
+            SharedMemories.MemoryManager.DummyParentInstructionModel = parentInstructionRequest;
 
             if (EInstituteParentInstructionProcessor == null)
             {
                 EInstituteParentInstructionProcessor = new INSTAuthenticationProcessor();
             }
 
-            EInstituteParentInstructionProcessor.ProcessInstitueParentInstructionRequest(쌔쌞, Constants.Delete, true);
+            EInstituteParentInstructionProcessor.ProcessInstitueParentInstructionRequest(parentInstructionRequest, Constants.Delete, true);
         }
         private void ManageLimitAndStopBasket()
         {

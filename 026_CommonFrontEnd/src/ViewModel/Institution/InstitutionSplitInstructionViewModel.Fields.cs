@@ -9,10 +9,10 @@ namespace CommonFrontEnd.ViewModel.Institution
     public partial class InstitutionSplitInstructionViewModel
     {
         // The four detail columns of the institution error log (CommonFunctions.WriteIntoInstitueErrorLogFile).
-        private string 쌘싆;
-        private string 쌘싪;
-        private string 쌘쌗;
-        private string 쌘싇;
+        private string logColumn1;
+        private string logColumn2;
+        private string logColumn3;
+        private string logColumn4;
 
         // The first entry of the parent id list: no parent, a new split. Its text is not in the
         // tree; a placeholder of its name stands for it.

@@ -28,10 +28,10 @@ namespace CommonFrontEnd.ViewModel.Institution
                     string isNEW = b.wn.싧슦();
                     // The four log detail fields are cleared on every save so that a failing check
                     // never logs values left over from an earlier attempt.
-                    쌘싆 = string.Empty;
-                    쌘싪 = string.Empty;
-                    쌘쌗 = string.Empty;
-                    쌘싇 = string.Empty;
+                    logColumn1 = string.Empty;
+                    logColumn2 = string.Empty;
+                    logColumn3 = string.Empty;
+                    logColumn4 = string.Empty;
 
                     // The 쌘쌕 selection means there is no parent, so its ID is taken as 0.
                     // SplitInstructionIdentifier empty also means 0, which is a new split.
@@ -120,8 +120,8 @@ namespace CommonFrontEnd.ViewModel.Institution
                             {
                                 this.ReplyMessage = b.wn.싶싃();
                                 InstitutionSplitInstructionViewModel.institutionSplitInstructionView?.txtDuration.Focus();
-                                쌘싆 = b.wn.싵싯() + Duration;
-                                CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, 쌘싆, 쌘싪, 쌘쌗, 쌘싇, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
+                                logColumn1 = b.wn.싵싯() + Duration;
+                                CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, logColumn1, logColumn2, logColumn3, logColumn4, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
                                 return;
                             }
                         }
@@ -133,25 +133,25 @@ namespace CommonFrontEnd.ViewModel.Institution
                             {
                                 this.ReplyMessage = b.wn.싶싮();
                                 InstitutionSplitInstructionViewModel.institutionSplitInstructionView?.txtInterval.Focus();
-                                쌘싆 = b.wn.싵싗() + Interval;
-                                CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, 쌘싆, 쌘싪, 쌘쌗, 쌘싇, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
+                                logColumn1 = b.wn.싵싗() + Interval;
+                                CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, logColumn1, logColumn2, logColumn3, logColumn4, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
                                 return;
                             }
                             else if (interval < 0 || interval > 60)
                             {
                                 this.ReplyMessage = b.wn.싵싮();
                                 InstitutionSplitInstructionViewModel.institutionSplitInstructionView?.txtInterval.Focus();
-                                쌘싆 = b.wn.싵싗() + Interval;
-                                CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, 쌘싆, 쌘싪, 쌘쌗, 쌘싇, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
+                                logColumn1 = b.wn.싵싗() + Interval;
+                                CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, logColumn1, logColumn2, logColumn3, logColumn4, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
                                 return;
                             }
                             else if (!string.IsNullOrWhiteSpace(Duration) && Convert.ToInt32(Interval) > Convert.ToInt32(Duration))
                             {
                                 this.ReplyMessage = b.wn.싶싂();
                                 InstitutionSplitInstructionViewModel.institutionSplitInstructionView?.txtInterval.Focus();
-                                쌘싆 = b.wn.싵싗() + Interval;
-                                쌘싪 = b.wn.싵싯() + Duration;
-                                CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, 쌘싆, 쌘싪, 쌘쌗, 쌘싇, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
+                                logColumn1 = b.wn.싵싗() + Interval;
+                                logColumn2 = b.wn.싵싯() + Duration;
+                                CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, logColumn1, logColumn2, logColumn3, logColumn4, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
                                 return;
                             }
                         }
@@ -163,16 +163,16 @@ namespace CommonFrontEnd.ViewModel.Institution
                             {
                                 this.ReplyMessage = b.wn.싶쌒();
                                 InstitutionSplitInstructionViewModel.institutionSplitInstructionView?.txtMaxVolume.Focus();
-                                쌘싆 = b.wn.싵쌛() + MaxVolume;
-                                CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, 쌘싆, 쌘싪, 쌘쌗, 쌘싇, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
+                                logColumn1 = b.wn.싵쌛() + MaxVolume;
+                                CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, logColumn1, logColumn2, logColumn3, logColumn4, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
                                 return;
                             }
                             else if (MaxVol < 0 || MaxVol > 50)
                             {
                                 this.ReplyMessage = b.wn.싶식();
                                 InstitutionSplitInstructionViewModel.institutionSplitInstructionView?.txtMaxVolume.Focus();
-                                쌘싆 = b.wn.싵쌛() + MaxVolume;
-                                CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, 쌘싆, 쌘싪, 쌘쌗, 쌘싇, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
+                                logColumn1 = b.wn.싵쌛() + MaxVolume;
+                                CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, logColumn1, logColumn2, logColumn3, logColumn4, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
                                 return;
                             }
                         }
@@ -181,8 +181,8 @@ namespace CommonFrontEnd.ViewModel.Institution
                         {
                             this.ReplyMessage = b.wn.싵싂();
                             InstitutionSplitInstructionViewModel.institutionSplitInstructionView?.cboPriceCondition.Focus();
-                            쌘싆 = b.wn.싵쌒();
-                            CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, 쌘싆, 쌘싪, 쌘쌗, 쌘싇, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
+                            logColumn1 = b.wn.싵쌒();
+                            CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, logColumn1, logColumn2, logColumn3, logColumn4, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
                             return;
                         }
 
@@ -202,8 +202,8 @@ namespace CommonFrontEnd.ViewModel.Institution
                         {
                             this.ReplyMessage = errMsg;
                             InstitutionSplitInstructionViewModel.institutionSplitInstructionView?.txtSplitQuantity.Focus();
-                            쌘싆 = b.wn.심슲() + this.SplitQuantity;
-                            CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, 쌘싆, 쌘싪, 쌘쌗, 쌘싇, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
+                            logColumn1 = b.wn.심슲() + this.SplitQuantity;
+                            CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, logColumn1, logColumn2, logColumn3, logColumn4, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
                             return;
                         }
                         else
@@ -249,14 +249,14 @@ namespace CommonFrontEnd.ViewModel.Institution
                                         {
                                             this.ReplyMessage = b.wn.싵식();
                                             InstitutionSplitInstructionViewModel.institutionSplitInstructionView?.txtSplitQuantity.Focus();
-                                            CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, 쌘싆, 쌘싪, 쌘쌗, 쌘싇, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
+                                            CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, logColumn1, logColumn2, logColumn3, logColumn4, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
                                             return;
                                         }
                                         else
                                         {
                                             this.ReplyMessage = b.wn.싵싣();
                                             InstitutionSplitInstructionViewModel.institutionSplitInstructionView?.txtSplitQuantity.Focus();
-                                            CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, 쌘싆, 쌘싪, 쌘쌗, 쌘싇, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
+                                            CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, logColumn1, logColumn2, logColumn3, logColumn4, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
                                             return;
                                         }
                                     }
@@ -264,7 +264,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                                     this.ReplyMessage = b.wn.싵식();
                                     InstitutionSplitInstructionViewModel.institutionSplitInstructionView?.txtSplitQuantity.Focus();
 
-                                    CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, 쌘싆, 쌘싪, 쌘쌗, 쌘싇, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
+                                    CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, logColumn1, logColumn2, logColumn3, logColumn4, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
                                     return;
                                 }
                             }
@@ -277,9 +277,9 @@ namespace CommonFrontEnd.ViewModel.Institution
                                 this.ReplyMessage = b.wn.싵싎();
                                 InstitutionSplitInstructionViewModel.institutionSplitInstructionView?.txtSplitQuantity.Focus();
 
-                                쌘싆 = b.wn.싵싈() + ParentPendingQuantity;
-                                쌘싪 = b.wn.심슲() + pendingQuantityNeeded.ToString();
-                                CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, 쌘싆, 쌘싪, 쌘쌗, 쌘싇, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
+                                logColumn1 = b.wn.싵싈() + ParentPendingQuantity;
+                                logColumn2 = b.wn.심슲() + pendingQuantityNeeded.ToString();
+                                CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, logColumn1, logColumn2, logColumn3, logColumn4, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
                                 return;
                             }
 
@@ -335,8 +335,8 @@ namespace CommonFrontEnd.ViewModel.Institution
                         {
                             ReplyMessage = b.wn.싵싩();
                             InstitutionSplitInstructionViewModel.institutionSplitInstructionView?.txtAccount.Focus();
-                            쌘싆 = b.wn.싵싘() + Account;
-                            CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, 쌘싆, 쌘싪, 쌘쌗, 쌘싇, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
+                            logColumn1 = b.wn.싵싘() + Account;
+                            CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, logColumn1, logColumn2, logColumn3, logColumn4, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
                             return;
                         }
 
@@ -344,8 +344,8 @@ namespace CommonFrontEnd.ViewModel.Institution
                         {
                             ReplyMessage = b.wn.싵슺();
                             InstitutionSplitInstructionViewModel.institutionSplitInstructionView?.txtAccount.Focus();
-                            쌘싆 = b.wn.싵싘() + Account;
-                            CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, 쌘싆, 쌘싪, 쌘쌗, 쌘싇, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
+                            logColumn1 = b.wn.싵싘() + Account;
+                            CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, logColumn1, logColumn2, logColumn3, logColumn4, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
                             return;
 
                         }
@@ -354,8 +354,8 @@ namespace CommonFrontEnd.ViewModel.Institution
                         {
                             ReplyMessage = b.wn.싶쌄();
                             InstitutionSplitInstructionViewModel.institutionSplitInstructionView?.txtDiscQuantity.Focus();
-                            쌘싆 = b.wn.싵쌁() + DisclosedQuantity;
-                            CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, 쌘싆, 쌘싪, 쌘쌗, 쌘싇, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
+                            logColumn1 = b.wn.싵쌁() + DisclosedQuantity;
+                            CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, logColumn1, logColumn2, logColumn3, logColumn4, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
                             return;
                         }
 
@@ -363,8 +363,8 @@ namespace CommonFrontEnd.ViewModel.Institution
                         {
                             this.ReplyMessage = b.wn.싵싊();
                             InstitutionSplitInstructionViewModel.institutionSplitInstructionView?.txtDiscQuantity.Focus();
-                            쌘싆 = b.wn.싵쌁() + DisclosedQuantity;
-                            CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, 쌘싆, 쌘싪, 쌘쌗, 쌘싇, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
+                            logColumn1 = b.wn.싵쌁() + DisclosedQuantity;
+                            CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, logColumn1, logColumn2, logColumn3, logColumn4, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
                             return;
                         }
 
@@ -375,8 +375,8 @@ namespace CommonFrontEnd.ViewModel.Institution
                         {
                             this.ReplyMessage = b.wn.싵심();
                             InstitutionSplitInstructionViewModel.institutionSplitInstructionView?.txtDiscQuantity.Focus();
-                            쌘싆 = b.wn.싵쌁() + DisclosedQuantity;
-                            CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, 쌘싆, 쌘싪, 쌘쌗, 쌘싇, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
+                            logColumn1 = b.wn.싵쌁() + DisclosedQuantity;
+                            CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, logColumn1, logColumn2, logColumn3, logColumn4, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
                             return;
                         }
 
@@ -389,16 +389,16 @@ namespace CommonFrontEnd.ViewModel.Institution
                             {
                                 this.ReplyMessage = b.wn.싵싽();
                                 InstitutionSplitInstructionViewModel.institutionSplitInstructionView?.cboMember.Focus();
-                                쌘싆 = b.wn.싵슮();
-                                CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, 쌘싆, 쌘싪, 쌘쌗, 쌘싇, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
+                                logColumn1 = b.wn.싵슮();
+                                CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, logColumn1, logColumn2, logColumn3, logColumn4, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
                                 return;
                             }
                             else if (SelectedTraderName == null || SelectedTraderName == b.wn.슱())
                             {
                                 this.ReplyMessage = b.wn.싵쌕();
                                 InstitutionSplitInstructionViewModel.institutionSplitInstructionView?.cboTrader.Focus();
-                                쌘싆 = b.wn.싵슨();
-                                CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, 쌘싆, 쌘싪, 쌘쌗, 쌘싇, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
+                                logColumn1 = b.wn.싵슨();
+                                CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, logColumn1, logColumn2, logColumn3, logColumn4, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
                                 return;
                             }
                         }
@@ -408,16 +408,16 @@ namespace CommonFrontEnd.ViewModel.Institution
                             {
                                 this.ReplyMessage = b.wn.싵쌃();
                                 InstitutionSplitInstructionViewModel.institutionSplitInstructionView?.cboMember.Focus();
-                                쌘싆 = b.wn.싵슮();
-                                CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, 쌘싆, 쌘싪, 쌘쌗, 쌘싇, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
+                                logColumn1 = b.wn.싵슮();
+                                CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, logColumn1, logColumn2, logColumn3, logColumn4, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
                                 return;
                             }
                             else if (SelectedTraderName == null || SelectedTraderName == b.wn.슱())
                             {
                                 this.ReplyMessage = b.wn.싵쌆();
                                 InstitutionSplitInstructionViewModel.institutionSplitInstructionView?.cboTrader.Focus();
-                                쌘싆 = b.wn.싵슨();
-                                CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, 쌘싆, 쌘싪, 쌘쌗, 쌘싇, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
+                                logColumn1 = b.wn.싵슨();
+                                CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, logColumn1, logColumn2, logColumn3, logColumn4, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
                                 return;
                             }
                         }
@@ -426,8 +426,8 @@ namespace CommonFrontEnd.ViewModel.Institution
                         {
                             this.ReplyMessage = b.wn.싵싏();
                             InstitutionSplitInstructionViewModel.institutionSplitInstructionView?.cboFundManager.Focus();
-                            쌘싆 = b.wn.싵싙();
-                            CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, 쌘싆, 쌘싪, 쌘쌗, 쌘싇, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
+                            logColumn1 = b.wn.싵싙();
+                            CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, logColumn1, logColumn2, logColumn3, logColumn4, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
                             return;
                         }
 
@@ -455,9 +455,9 @@ namespace CommonFrontEnd.ViewModel.Institution
                         if (!string.IsNullOrWhiteSpace(TradedQuantity) && Convert.ToInt64(SplitQuantity) < Convert.ToInt64(TradedQuantity))
                         {
                             this.ReplyMessage = b.wn.싵쌞();
-                            쌘싆 = b.wn.심슲() + SplitQuantity;
-                            쌘싪 = b.wn.싵싆() + TradedQuantity;
-                            CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, 쌘싆, 쌘싪, 쌘쌗, 쌘싇, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
+                            logColumn1 = b.wn.심슲() + SplitQuantity;
+                            logColumn2 = b.wn.싵싆() + TradedQuantity;
+                            CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, logColumn1, logColumn2, logColumn3, logColumn4, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
                             return;
                         }
 
@@ -473,8 +473,8 @@ namespace CommonFrontEnd.ViewModel.Institution
                             {
                                 this.ReplyMessage = errorMsg;
                                 InstitutionSplitInstructionViewModel.institutionSplitInstructionView?.txtConditionPrice.Focus();
-                                쌘싆 = b.wn.싵싪() + ConditionPrice;
-                                CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, 쌘싆, 쌘싪, 쌘쌗, 쌘싇, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
+                                logColumn1 = b.wn.싵싪() + ConditionPrice;
+                                CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, logColumn1, logColumn2, logColumn3, logColumn4, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
                                 return;
                             }
                             else
@@ -540,7 +540,7 @@ Model.Institution.InstructionStatus.FE.ToString() &&
                         !InstitutionAccessRightsViewModel.InstitutionAccessRightsMemory[Convert.ToInt32(Common.Enumerations.AccessRights.FullyExecuted)].LstInstRightIsChecked)
                             {
                                 this.ReplyMessage = b.wn.싵쌗();
-                                CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, 쌘싆, 쌘싪, 쌘쌗, 쌘싇, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
+                                CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, logColumn1, logColumn2, logColumn3, logColumn4, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
                                 return;
                             }
                         }
@@ -612,7 +612,7 @@ Model.Institution.InstructionStatus.FE.ToString() &&
                         // The dealer is inactive or suspended. This is logged with both IDs set to
                         // 0 because they have not been worked out yet.
                         this.ReplyMessage = b.wn.싵싇();
-                        Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, 쌘싆, 쌘싪, 쌘쌗, 쌘싇, this.ReplyMessage, 0, 0);
+                        Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, logColumn1, logColumn2, logColumn3, logColumn4, this.ReplyMessage, 0, 0);
                         return;
                     }
                 }
@@ -631,8 +631,8 @@ Model.Institution.InstructionStatus.FE.ToString() &&
             {
                 this.ReplyMessage = b.wn.싵슳();
                 InstitutionSplitInstructionViewModel.institutionSplitInstructionView?.cbxSide.Focus();
-                쌘싆 = b.wn.쌢슬() + (!this.SelectedBuySellFlag.HasValue ? b.wn.싵싕() : this.SelectedBuySellFlag.Value.ToString());
-                CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, 쌘싆, 쌘싪, 쌘쌗, 쌘싇, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
+                logColumn1 = b.wn.쌢슬() + (!this.SelectedBuySellFlag.HasValue ? b.wn.싵싕() : this.SelectedBuySellFlag.Value.ToString());
+                CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, logColumn1, logColumn2, logColumn3, logColumn4, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
                 return false;
             }
 
@@ -647,8 +647,8 @@ Model.Institution.InstructionStatus.FE.ToString() &&
             {
                 this.ReplyMessage = error;
                 InstitutionSplitInstructionViewModel.institutionSplitInstructionView?.txtScripID.Focus();
-                쌘싆 = b.wn.싵싅() + (string.IsNullOrWhiteSpace(SelectedScripId) ? b.wn.싵슬() : SelectedScripId);
-                CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, 쌘싆, 쌘싪, 쌘쌗, 쌘싇, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
+                logColumn1 = b.wn.싵싅() + (string.IsNullOrWhiteSpace(SelectedScripId) ? b.wn.싵슬() : SelectedScripId);
+                CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, logColumn1, logColumn2, logColumn3, logColumn4, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
                 return false;
             }
             #endregion
@@ -658,8 +658,8 @@ Model.Institution.InstructionStatus.FE.ToString() &&
             else if (string.IsNullOrWhiteSpace(this.CompanyName))
             {
                 this.ReplyMessage = b.wn.싵싱();
-                쌘싆 = b.wn.싵싳() + (string.IsNullOrWhiteSpace(CompanyName) ? b.wn.싵슬() : CompanyName);
-                CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, 쌘싆, 쌘싪, 쌘쌗, 쌘싇, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
+                logColumn1 = b.wn.싵싳() + (string.IsNullOrWhiteSpace(CompanyName) ? b.wn.싵슬() : CompanyName);
+                CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, logColumn1, logColumn2, logColumn3, logColumn4, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
                 return false;
             }
 
@@ -682,8 +682,8 @@ Model.Institution.InstructionStatus.FE.ToString() &&
             {
                 this.ReplyMessage = message;
                 InstitutionSplitInstructionViewModel.institutionSplitInstructionView?.txtParentQuantity.Focus();
-                쌘싆 = b.wn.심싾() + (string.IsNullOrWhiteSpace(ParentQuantity) ? b.wn.싵슬() : ParentQuantity);
-                CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, 쌘싆, 쌘싪, 쌘쌗, 쌘싇, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
+                logColumn1 = b.wn.심싾() + (string.IsNullOrWhiteSpace(ParentQuantity) ? b.wn.싵슬() : ParentQuantity);
+                CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, logColumn1, logColumn2, logColumn3, logColumn4, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
                 return false;
             }
 
@@ -710,8 +710,8 @@ Model.Institution.InstructionStatus.FE.ToString() &&
             {
                 this.ReplyMessage = errMsg;
                 InstitutionSplitInstructionViewModel.institutionSplitInstructionView?.txtPrice.Focus();
-                쌘싆 = b.wn.싵슦() + (string.IsNullOrWhiteSpace(Price) ? b.wn.싵슬() : Price);
-                CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, 쌘싆, 쌘싪, 쌘쌗, 쌘싇, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
+                logColumn1 = b.wn.싵슦() + (string.IsNullOrWhiteSpace(Price) ? b.wn.싵슬() : Price);
+                CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), Title, logColumn1, logColumn2, logColumn3, logColumn4, this.ReplyMessage, ParentInstructionID, SplitLatestInstructionID);
                 return false;
             }
             #endregion

@@ -30,15 +30,15 @@ namespace CommonFrontEnd.ViewModel.Order
             // the check that stopped the order, or nothing when a dialog was the reason.
             ErrorMsg = string.Empty;
 
-            쌖쌄?._txtScip?.Focus();
+            orderEntryWindow?._txtScip?.Focus();
 
             try
             {
-                // 쌖싣 carries the error text and 쌖싈 the message type back from every Validations
-                // call by ref. Each check resets 쌖싣 first, because a non-empty value is the only
+                // errorMessage carries the error text and messageCategory the message type back from every Validations
+                // call by ref. Each check resets errorMessage first, because a non-empty value is the only
                 // signal that the check failed.
-                쌖싣 = string.Empty;
-                쌖싈 = string.Empty;
+                errorMessage = string.Empty;
+                messageCategory = string.Empty;
 
                 bool IsLocErrorCode = false;
                 bool IsLocInvExchCode = false;
@@ -133,15 +133,15 @@ namespace CommonFrontEnd.ViewModel.Order
                 // here, before any field checks run.
                 if (objNormalOrderModel.IsBOWOrder)
                 {
-                    쌖싣 = string.Empty;
+                    errorMessage = string.Empty;
                     if (Validations.CheckBOWLoggedinStatus())
                     {
-                        쌖싣 = MessagesConstants.LoginForBOWRequired;
+                        errorMessage = MessagesConstants.LoginForBOWRequired;
                     }
 
-                    if (쌖싣 != string.Empty)
+                    if (errorMessage != string.Empty)
                     {
-                        ErrorMsg = 쌖싣;
+                        ErrorMsg = errorMessage;
                         return;
                     }
                 }
@@ -149,151 +149,151 @@ namespace CommonFrontEnd.ViewModel.Order
                 // The checks run in a fixed order, from scrip and login through quantity, price,
                 // client and retention, and the first failure ends the method. Moving a check
                 // changes which message the user sees first.
-                쌖싣 = string.Empty;
-                Validations.ValidateScripCode1(ScripCode.ToString(), ref 쌖싣, ref 쌖싈);
-                if (쌖싣 != string.Empty)
+                errorMessage = string.Empty;
+                Validations.ValidateScripCode1(ScripCode.ToString(), ref errorMessage, ref messageCategory);
+                if (errorMessage != string.Empty)
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                     return;
                 }
 
-                쌖싣 = string.Empty;
-                Validations.ValidateSegLoginForOrders1(ScripCode.ToString(), ref 쌖싣, ref 쌖싈, objNormalOrderModel.IsBOWOrder);
-                if (쌖싣 != string.Empty)
+                errorMessage = string.Empty;
+                Validations.ValidateSegLoginForOrders1(ScripCode.ToString(), ref errorMessage, ref messageCategory, objNormalOrderModel.IsBOWOrder);
+                if (errorMessage != string.Empty)
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                     return;
                 }
 
-                쌖싣 = string.Empty;
-                Validations.ValidateScripID1(strScripID, ref 쌖싣, ref 쌖싈);
-                if (쌖싣 != string.Empty)
+                errorMessage = string.Empty;
+                Validations.ValidateScripID1(strScripID, ref errorMessage, ref messageCategory);
+                if (errorMessage != string.Empty)
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                     return;
                 }
 
-                쌖싣 = string.Empty;
-                Validations.ValidateScodeVsScripId1(ScripCode.ToString(), strScripID, ref 쌖싣, ref 쌖싈);
-                if (쌖싣 != string.Empty)
+                errorMessage = string.Empty;
+                Validations.ValidateScodeVsScripId1(ScripCode.ToString(), strScripID, ref errorMessage, ref messageCategory);
+                if (errorMessage != string.Empty)
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                     return;
                 }
 
-                쌖싣 = string.Empty;
-                Validations.ValidateBuySellField1(BuySell, ref 쌖싣, ref 쌖싈);
-                if (쌖싣 != string.Empty)
+                errorMessage = string.Empty;
+                Validations.ValidateBuySellField1(BuySell, ref errorMessage, ref messageCategory);
+                if (errorMessage != string.Empty)
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                     return;
                 }
 
-                쌖싣 = string.Empty;
-                Validations.ValidateQuantity1(ScripCode.ToString(), quant, ref 쌖싣, ref 쌖싈);
-                if (쌖싣 != string.Empty)
+                errorMessage = string.Empty;
+                Validations.ValidateQuantity1(ScripCode.ToString(), quant, ref errorMessage, ref messageCategory);
+                if (errorMessage != string.Empty)
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                     return;
                 }
 
-                쌖싣 = string.Empty;
-                Validations.VaildateQtyAdditional(ScripCode.ToString(), revQuant, quant, contractIndicator1, ref 쌖싣, ref 쌖싈);
-                if (쌖싣 != string.Empty)
+                errorMessage = string.Empty;
+                Validations.VaildateQtyAdditional(ScripCode.ToString(), revQuant, quant, contractIndicator1, ref errorMessage, ref messageCategory);
+                if (errorMessage != string.Empty)
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                     return;
                 }
 
-                쌖싣 = string.Empty;
-                Validations.VaildateRevealQuantity1(ScripCode.ToString(), revQuant, quant, ref 쌖싣, ref 쌖싈);
-                if (쌖싣 != string.Empty)
+                errorMessage = string.Empty;
+                Validations.VaildateRevealQuantity1(ScripCode.ToString(), revQuant, quant, ref errorMessage, ref messageCategory);
+                if (errorMessage != string.Empty)
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                     return;
                 }
 
-                쌖싣 = string.Empty;
+                errorMessage = string.Empty;
                 // The raw rate field is passed here, not the trimmed limitRate. The 'R' flag is
                 // also passed to the trigger price check.
-                Validations.ValidatePrice1(ScripCode.ToString(), rate, ref 쌖싣, ref 쌖싈, 'R');
-                if (쌖싣 != string.Empty)
+                Validations.ValidatePrice1(ScripCode.ToString(), rate, ref errorMessage, ref messageCategory, 'R');
+                if (errorMessage != string.Empty)
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                     return;
                 }
                     //IMP: Added on 01-FEB-2017 For Product Scheme 3in1
                  if (OcoChecked)
                 {
-                    쌖싣 = string.Empty;
-                    Validations.ValidateTriggerPrice1(ScripCode.ToString(), trggPrice, contractIndicator1, ref 쌖싣, ref 쌖싈, 'R');
-                    if (쌖싣 != string.Empty)
+                    errorMessage = string.Empty;
+                    Validations.ValidateTriggerPrice1(ScripCode.ToString(), trggPrice, contractIndicator1, ref errorMessage, ref messageCategory, 'R');
+                    if (errorMessage != string.Empty)
                     {
-                        ErrorMsg = 쌖싣;
+                        ErrorMsg = errorMessage;
                         return;
                     }
                 }
 
-                쌖싣 = string.Empty;
+                errorMessage = string.Empty;
                 /*Product Scheme Changes Begins*/
                 if (objNormalOrderModel.IsBOWOrder)
                 {
-                    Validations.ValidateBOWClientId(clientid1, ref 쌖싣, ref 쌖싈);
-                    if (쌖싣 != string.Empty)
+                    Validations.ValidateBOWClientId(clientid1, ref errorMessage, ref messageCategory);
+                    if (errorMessage != string.Empty)
                     {
-                        ErrorMsg = 쌖싣;
+                        ErrorMsg = errorMessage;
                         return;
                     }
                 }
                 else
                 {
-                    Validations.ValidateClientID1(clientid1, ref 쌖싣, ref 쌖싈);
-                    if (쌖싣 != string.Empty)
+                    Validations.ValidateClientID1(clientid1, ref errorMessage, ref messageCategory);
+                    if (errorMessage != string.Empty)
                     {
-                        ErrorMsg = 쌖싣;
+                        ErrorMsg = errorMessage;
                         return;
                     }
                 }
                 /*Product Scheme Changes Ends*/
 
-                쌖싣 = string.Empty;
-                Validations.ValidateClientType1(ClientType, clientid1, ref 쌖싣, ref 쌖싈);
-                if (쌖싣 != string.Empty)
+                errorMessage = string.Empty;
+                Validations.ValidateClientType1(ClientType, clientid1, ref errorMessage, ref messageCategory);
+                if (errorMessage != string.Empty)
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                     return;
                 }
 
                 //For stoping the order placement if the client type and client id mismatch
-                쌖싣 = string.Empty;
-                Validations.ValidateClientTypeVsClientIDBusiness(clientid1, ClientType, ref 쌖싣, ref 쌖싈);
-                if (쌖싣 != string.Empty)
+                errorMessage = string.Empty;
+                Validations.ValidateClientTypeVsClientIDBusiness(clientid1, ClientType, ref errorMessage, ref messageCategory);
+                if (errorMessage != string.Empty)
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                     return;
                 }
 
-                쌖싣 = string.Empty;
-                // For NEquity, 쌖싣 is set to the segment name before the call, which gives
+                errorMessage = string.Empty;
+                // For NEquity, errorMessage is set to the segment name before the call, which gives
                 // ValidateRetention1 the segment as an input. After the call, a non-empty value
                 // still means an error.
-                if (Scrip == ScripSegment.NEquity.ToString()) 쌖싣 = ScripSegment.NEquity.ToString();
-                Validations.ValidateRetention1(contractIndicator1, RetType, ref 쌖싣, ref 쌖싈, 'N');//To validate retention according to the segment
-                if (쌖싣 != string.Empty)
+                if (Scrip == ScripSegment.NEquity.ToString()) errorMessage = ScripSegment.NEquity.ToString();
+                Validations.ValidateRetention1(contractIndicator1, RetType, ref errorMessage, ref messageCategory, 'N');//To validate retention according to the segment
+                if (errorMessage != string.Empty)
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                     return;
                 }
 
-                쌖싣 = string.Empty;
+                errorMessage = string.Empty;
                 // ValidateCPCode1 may change ClientType and partiCode by ref, and the new values
                 // flow into ModelCreation. A "login required" result is not shown as an error: the
                 // order goes on only when a default client type was selected, and otherwise stops
                 // silently.
-                bool isDefClientTypeSelected = Validations.ValidateCPCode1(ScripCode.ToString(), ref ClientType, contractIndicator1, ref partiCode, ref 쌖싣, ref 쌖싈, MainWindowVM.GetInstance.ValInd);
-                if (쌖싣 != string.Empty)
+                bool isDefClientTypeSelected = Validations.ValidateCPCode1(ScripCode.ToString(), ref ClientType, contractIndicator1, ref partiCode, ref errorMessage, ref messageCategory, MainWindowVM.GetInstance.ValInd);
+                if (errorMessage != string.Empty)
                 {
-                    if (쌖싣.StartsWith(MessagesConstants.loginRequired))
+                    if (errorMessage.StartsWith(MessagesConstants.loginRequired))
                     {
                         if (isDefClientTypeSelected)
                         {
@@ -307,17 +307,17 @@ namespace CommonFrontEnd.ViewModel.Order
                     }
                     else
                     {
-                        ErrorMsg = 쌖싣;
+                        ErrorMsg = errorMessage;
                         return;
                     }
                 }
 
                 
-                쌖싣 = string.Empty;
-                Validations.ValidateOrderType1(contractIndicator1, ref 쌖싣, ref 쌖싈);
-                if (쌖싣 != string.Empty)
+                errorMessage = string.Empty;
+                Validations.ValidateOrderType1(contractIndicator1, ref errorMessage, ref messageCategory);
+                if (errorMessage != string.Empty)
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                     return;
                 }
 
@@ -341,11 +341,11 @@ namespace CommonFrontEnd.ViewModel.Order
                 // -1) must also allow trigger orders before an OCO order can go ahead.
                 if (MasterSharedMemory.objScripMasterDictAll[ScripCode].statergyID != -1 && objNormalOrderModel.IsOCOOrder)
                 {
-                    쌖싣 = string.Empty;
-                    Validations.ValidateOrderTypeforStatergy(MessagesConstants.TriggerOrders, ref 쌖싣, ref 쌖싈);
-                    if (쌖싣 != string.Empty)
+                    errorMessage = string.Empty;
+                    Validations.ValidateOrderTypeforStatergy(MessagesConstants.TriggerOrders, ref errorMessage, ref messageCategory);
+                    if (errorMessage != string.Empty)
                     {
-                        ErrorMsg = 쌖싣;
+                        ErrorMsg = errorMessage;
                         return;
                     }
 
@@ -359,23 +359,23 @@ namespace CommonFrontEnd.ViewModel.Order
                     objNormalOrderModel.SplitID = 싢싔;
                     objNormalOrderModel.isInstOrder = true;
 
-                    쌖싣 = string.Empty;
+                    errorMessage = string.Empty;
                     if (CommonFunctions.CheckMaxSliceORder(objNormalOrderModel.SplitID, 1))
                     {
-                        쌖싣 = MessagesConstants.ErrorSClientExceedSlice;
-                        if (쌖싣 != string.Empty)
+                        errorMessage = MessagesConstants.ErrorSClientExceedSlice;
+                        if (errorMessage != string.Empty)
                         {
-                            ErrorMsg = 쌖싣;
+                            ErrorMsg = errorMessage;
                             return;
                         }
                     }
 
                     if (MainWindowVM.GetInstance.InstructionMemory[objNormalOrderModel.SplitID].BuyOrSell != BuySell)
                     {
-                        쌖싣 = MessagesConstants.BuysellDoesnttMatch;
-                        if (쌖싣 != string.Empty)
+                        errorMessage = MessagesConstants.BuysellDoesnttMatch;
+                        if (errorMessage != string.Empty)
                         {
-                            ErrorMsg = 쌖싣;
+                            ErrorMsg = errorMessage;
                             return;
                         }
                     }
@@ -428,10 +428,10 @@ namespace CommonFrontEnd.ViewModel.Order
                     // to the catch below.
                     if (Convert.ToInt64(quant) > 999999999)
                     {
-                        쌖싣 = MessagesConstants.ErrorQuantityLimit;
-                        if (쌖싣 != string.Empty)
+                        errorMessage = MessagesConstants.ErrorQuantityLimit;
+                        if (errorMessage != string.Empty)
                         {
-                            ErrorMsg = 쌖싣;
+                            ErrorMsg = errorMessage;
                             return;
                         }
                     }
@@ -441,10 +441,10 @@ namespace CommonFrontEnd.ViewModel.Order
                     if (Scrip != ScripSegment.NEquity.ToString() &&
                         MainWindowVM.GetInstance.InstructionMemory[objNormalOrderModel.SplitID].ScripCode != ScripCode.ToString())
                     {
-                        쌖싣 = MessagesConstants.ErrorSplitSameScripCode;
-                        if (쌖싣 != string.Empty)
+                        errorMessage = MessagesConstants.ErrorSplitSameScripCode;
+                        if (errorMessage != string.Empty)
                         {
-                            ErrorMsg = 쌖싣;
+                            ErrorMsg = errorMessage;
                             return;
                         }
                     }
@@ -465,17 +465,17 @@ namespace CommonFrontEnd.ViewModel.Order
                 // Convert.ToInt32 throws when the quantity is above int.MaxValue. Any exception
                 // lands in the catch, which only logs it, so no order is sent.
                 objNormalOrderModel.PendingDisplayQuantity = Convert.ToInt32(quant);
-                쌖싣 = string.Empty;
+                errorMessage = string.Empty;
                 ErrorMsg = string.Empty;
                 // Client entitlement only blocks on a SystemError, and then only when the user
                 // answers No. Any other kind of failure here is ignored.
-                Validations.ValidateClientTypeBussinessValidation(ScripCode.ToString(), ClientType, clientid1, ref 쌖싣, ref 쌖싈);//For New client entitlement functionality
-                if (쌖싣 != string.Empty)
+                Validations.ValidateClientTypeBussinessValidation(ScripCode.ToString(), ClientType, clientid1, ref errorMessage, ref messageCategory);//For New client entitlement functionality
+                if (errorMessage != string.Empty)
                 {
-                    if (쌖싈 == MessageTypes.SystemError.ToString())
+                    if (messageCategory == MessageTypes.SystemError.ToString())
                     {
-                        쌖싣 = 쌖싣 + MessagesConstants.ProceedMsg;
-                        MessageBoxResult result = MessageBox.Show(쌖싣, MessagesConstants.ErrorHeading, MessageBoxButton.YesNo, MessageBoxImage.Exclamation);
+                        errorMessage = errorMessage + MessagesConstants.ProceedMsg;
+                        MessageBoxResult result = MessageBox.Show(errorMessage, MessagesConstants.ErrorHeading, MessageBoxButton.YesNo, MessageBoxImage.Exclamation);
                         if (MessageBoxResult.No == result)
                         {
                             return;
@@ -488,18 +488,18 @@ namespace CommonFrontEnd.ViewModel.Order
                 // result.
                 if (!objNormalOrderModel.IsBOWOrder)
                 {
-                    쌖싣 = string.Empty;
-                    bool orderEntitlementCheck = Validations.TraderEntitlementValidations(objNormalOrderModel, ref 쌖싣, MessagesConstants.MarketOrderValidation);
+                    errorMessage = string.Empty;
+                    bool orderEntitlementCheck = Validations.TraderEntitlementValidations(objNormalOrderModel, ref errorMessage, MessagesConstants.MarketOrderValidation);
                     if (orderEntitlementCheck == false)
                     {
-                        ErrorMsg = 쌖싣;
+                        ErrorMsg = errorMessage;
                         return;
                     }
 
                     //For Asm/Gsm validation For New UI
                     if (objNormalOrderModel?.Segment == ScripSegment.Equity.ToString())
                     {
-                        bool checkASMGSM = Validations.ValidateASMGSM1(objNormalOrderModel.ScripCode, objNormalOrderModel.Segment, MainWindowVM.GetInstance.ValInd, ref 쌖싈);
+                        bool checkASMGSM = Validations.ValidateASMGSM1(objNormalOrderModel.ScripCode, objNormalOrderModel.Segment, MainWindowVM.GetInstance.ValInd, ref messageCategory);
                         if (checkASMGSM == false)
                         {
                             return;
@@ -512,14 +512,14 @@ namespace CommonFrontEnd.ViewModel.Order
                 // any other failure always stops the order.
                 if (!objNormalOrderModel.IsBOWOrder)
                 {
-                    쌖싣 = string.Empty;
-                    var objordsContainer = Validations.OrderSettingValidationForQtyAndValue(objNormalOrderModel, ref 쌖싣, ref 쌖싈);
+                    errorMessage = string.Empty;
+                    var objordsContainer = Validations.OrderSettingValidationForQtyAndValue(objNormalOrderModel, ref errorMessage, ref messageCategory);
                     if (!objordsContainer)
                     {
-                        if (쌖싈 == MessageTypes.SystemError.ToString())
+                        if (messageCategory == MessageTypes.SystemError.ToString())
                         {
-                            쌖싣 = 쌖싣 + MessagesConstants.ProceedMsg;
-                            MessageBoxResult result = MessageBox.Show(쌖싣, MessagesConstants.ErrorHeading2, MessageBoxButton.YesNo, MessageBoxImage.Question);
+                            errorMessage = errorMessage + MessagesConstants.ProceedMsg;
+                            MessageBoxResult result = MessageBox.Show(errorMessage, MessagesConstants.ErrorHeading2, MessageBoxButton.YesNo, MessageBoxImage.Question);
                             if (MessageBoxResult.No == result)
                             {
                                 return;
@@ -527,19 +527,19 @@ namespace CommonFrontEnd.ViewModel.Order
                         }
                         else
                         {
-                            MessageBox.Show(쌖싣, MessagesConstants.LabelDefaultHedding, MessageBoxButton.OK, MessageBoxImage.Hand);
+                            MessageBox.Show(errorMessage, MessagesConstants.LabelDefaultHedding, MessageBoxButton.OK, MessageBoxImage.Hand);
                             return;
                         }
                     }
 
-                    쌖싣 = string.Empty;
-                    bool objOrdersettingcheckvalidation = Validations.OrderSettingValidationForShirtClientLimit(objNormalOrderModel, ref 쌖싣, ref 쌖싈);
+                    errorMessage = string.Empty;
+                    bool objOrdersettingcheckvalidation = Validations.OrderSettingValidationForShirtClientLimit(objNormalOrderModel, ref errorMessage, ref messageCategory);
                     if (!objOrdersettingcheckvalidation)
                     {
-                        if (쌖싈 == MessageTypes.SystemError.ToString())
+                        if (messageCategory == MessageTypes.SystemError.ToString())
                         {
-                            쌖싣 = 쌖싣 + MessagesConstants.ProceedMsg;
-                            MessageBoxResult result = MessageBox.Show(쌖싣, MessagesConstants.ErrorHeading2, MessageBoxButton.YesNo, MessageBoxImage.Question);
+                            errorMessage = errorMessage + MessagesConstants.ProceedMsg;
+                            MessageBoxResult result = MessageBox.Show(errorMessage, MessagesConstants.ErrorHeading2, MessageBoxButton.YesNo, MessageBoxImage.Question);
                             if (MessageBoxResult.No == result)
                             {
                                 return;
@@ -547,7 +547,7 @@ namespace CommonFrontEnd.ViewModel.Order
                         }
                         else
                         {
-                            MessageBox.Show(쌖싣, MessagesConstants.LabelDefaultHedding, MessageBoxButton.OK, MessageBoxImage.Hand);
+                            MessageBox.Show(errorMessage, MessagesConstants.LabelDefaultHedding, MessageBoxButton.OK, MessageBoxImage.Hand);
                             return;
                         }
                     }
@@ -562,10 +562,10 @@ namespace CommonFrontEnd.ViewModel.Order
                     if (Convert.ToInt32(quant) >
                         Convert.ToInt64(MainWindowVM.GetInstance.InstructionMemory[objNormalOrderModel.SplitID].PendingQuantity))
                     {
-                        쌖싣 = MessagesConstants.ErrorQuantityExceedPendingQuantity;
-                        if (쌖싣 != string.Empty)
+                        errorMessage = MessagesConstants.ErrorQuantityExceedPendingQuantity;
+                        if (errorMessage != string.Empty)
                         {
-                            ErrorMsg = 쌖싣;
+                            ErrorMsg = errorMessage;
                             return;
                         }
                     }

@@ -21,8 +21,8 @@ namespace CommonFrontEnd.ViewModel.Order
     {
         #region PrivateMethods
         /// <summary>
-        /// Validates the order field by field and sends it. Each check clears 쌖싣 first and stops at
-        /// the first error, so the user sees only one message at a time. 쌖싈 is never cleared
+        /// Validates the order field by field and sends it. Each check clears errorMessage first and stops at
+        /// the first error, so the user sees only one message at a time. messageCategory is never cleared
         /// between checks, so each later check sees whatever the previous one left in it. Any
         /// exception is caught at the end and only logged; ErrorMsg keeps its last value.
         /// </summary>
@@ -30,12 +30,12 @@ namespace CommonFrontEnd.ViewModel.Order
         {
             OrderModel orderModel = new OrderModel();
             ErrorMsg = string.Empty;
-            쌖쌄?.쌇싡?.Focus();
+            orderEntryWindow?.쌇싡?.Focus();
             try
             {
-                쌖싣 = string.Empty;
+                errorMessage = string.Empty;
 
-                쌖싈 = string.Empty;
+                messageCategory = string.Empty;
 
                 // scripCode stays 0 and strScripID keeps this starting value when the segment
                 // matches none of the branches below. The scrip checks then reject the order.
@@ -121,163 +121,163 @@ namespace CommonFrontEnd.ViewModel.Order
                     return;
                 }
 
-                쌖싣 = string.Empty; 
+                errorMessage = string.Empty; 
 
-                Validations.ValidateScripCode1(Convert.ToString(scripCode), ref 쌖싣, ref 쌖싈);
-                if (쌖싣 != string.Empty)
+                Validations.ValidateScripCode1(Convert.ToString(scripCode), ref errorMessage, ref messageCategory);
+                if (errorMessage != string.Empty)
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                     return;
                 }
 
-                쌖싣 = string.Empty;
+                errorMessage = string.Empty;
 
-                Validations.ValidateSegLoginForOrders1(Convert.ToString(scripCode), ref 쌖싣, ref 쌖싈, false);
-                if (쌖싣 != string.Empty)
+                Validations.ValidateSegLoginForOrders1(Convert.ToString(scripCode), ref errorMessage, ref messageCategory, false);
+                if (errorMessage != string.Empty)
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                     return;
                 }
 
-                쌖싣 = string.Empty;
+                errorMessage = string.Empty;
 
-                Validations.ValidateScripID1(strScripID, ref 쌖싣, ref 쌖싈);
-                if (쌖싣 != string.Empty)
+                Validations.ValidateScripID1(strScripID, ref errorMessage, ref messageCategory);
+                if (errorMessage != string.Empty)
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                     return;
                 }
 
-                쌖싣 = string.Empty;
+                errorMessage = string.Empty;
 
-                Validations.ValidateScodeVsScripId1(Convert.ToString(scripCode), strScripID, ref 쌖싣, ref 쌖싈);
-                if (쌖싣 != string.Empty)
+                Validations.ValidateScodeVsScripId1(Convert.ToString(scripCode), strScripID, ref errorMessage, ref messageCategory);
+                if (errorMessage != string.Empty)
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                     return;
                 }
 
-                쌖싣 = string.Empty;
+                errorMessage = string.Empty;
 
-                Validations.ValidateBuySellField1(buySell, ref 쌖싣, ref 쌖싈);
-                if (쌖싣 != string.Empty)
+                Validations.ValidateBuySellField1(buySell, ref errorMessage, ref messageCategory);
+                if (errorMessage != string.Empty)
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                     return;
                 }
 
-                쌖싣 = string.Empty;
+                errorMessage = string.Empty;
 
                 // Quantity is checked before the disclosed-quantity checks because those compare
                 // against it. Convert.ToInt32 further down also relies on this check having
                 // passed.
-                Validations.ValidateQuantity1(Convert.ToString(scripCode), scripQty, ref 쌖싣, ref 쌖싈);
-                if (쌖싣 != string.Empty)
+                Validations.ValidateQuantity1(Convert.ToString(scripCode), scripQty, ref errorMessage, ref messageCategory);
+                if (errorMessage != string.Empty)
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                     return;
                 }
 
-                쌖싣 = string.Empty;
+                errorMessage = string.Empty;
 
-                Validations.VaildateQtyAdditional(Convert.ToString(scripCode), scripReveleQty, scripQty, appid, ref 쌖싣, ref 쌖싈);
-                if (쌖싣 != string.Empty)
+                Validations.VaildateQtyAdditional(Convert.ToString(scripCode), scripReveleQty, scripQty, appid, ref errorMessage, ref messageCategory);
+                if (errorMessage != string.Empty)
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                     return;
                 }
 
-                쌖싣 = string.Empty;
+                errorMessage = string.Empty;
 
-                Validations.VaildateRevealQuantity1(Convert.ToString(scripCode), scripReveleQty, scripQty, ref 쌖싣,ref 쌖싈);
-                if (쌖싣 != string.Empty)
+                Validations.VaildateRevealQuantity1(Convert.ToString(scripCode), scripReveleQty, scripQty, ref errorMessage,ref messageCategory);
+                if (errorMessage != string.Empty)
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                     return;
                 }
 
-                쌖싣 = string.Empty;
+                errorMessage = string.Empty;
 
                 // The raw rate field is passed here, but the trimmed scripRate goes into the
                 // model. The 'R' flag is forwarded as given.
-                Validations.ValidatePrice1(Convert.ToString(scripCode), rate, ref 쌖싣, ref 쌖싈, 'R');
-                if (쌖싣 != string.Empty)
+                Validations.ValidatePrice1(Convert.ToString(scripCode), rate, ref errorMessage, ref messageCategory, 'R');
+                if (errorMessage != string.Empty)
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                     return;
                 }
 
 
-                쌖싣 = string.Empty;
+                errorMessage = string.Empty;
 
-                Validations.ValidateClientID1(clientId, ref 쌖싣, ref 쌖싈);
-                if (쌖싣 != string.Empty)
+                Validations.ValidateClientID1(clientId, ref errorMessage, ref messageCategory);
+                if (errorMessage != string.Empty)
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                     return;
                 }
 
-                쌖싣 = string.Empty;
+                errorMessage = string.Empty;
 
-                Validations.ValidateClientType1(clientType, clientId, ref 쌖싣, ref 쌖싈);
-                if (쌖싣 != string.Empty)
+                Validations.ValidateClientType1(clientType, clientId, ref errorMessage, ref messageCategory);
+                if (errorMessage != string.Empty)
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                     return;
                 }
 
-                쌖싣 = string.Empty;
+                errorMessage = string.Empty;
 
-                Validations.ValidateClientTypeVsClientIDBusiness(clientId, clientType, ref 쌖싣, ref 쌖싈);
-                if (쌖싣 != string.Empty)
+                Validations.ValidateClientTypeVsClientIDBusiness(clientId, clientType, ref errorMessage, ref messageCategory);
+                if (errorMessage != string.Empty)
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                     return;
                 }
 
-                쌖싣 = string.Empty;
+                errorMessage = string.Empty;
 
                 // clientType and participantCode are passed by ref and may be changed here. This
                 // check must therefore stay ahead of ModelCreation, which reads both.
-                bool blValidStation =  Validations.ValidateCPCode1(Convert.ToString(scripCode), ref clientType, appid, ref participantCode, ref 쌖싣, ref 쌖싈, b.wn.싏싶());
-                if (쌖싣 != string.Empty)
+                bool blValidStation =  Validations.ValidateCPCode1(Convert.ToString(scripCode), ref clientType, appid, ref participantCode, ref errorMessage, ref messageCategory, b.wn.싏싶());
+                if (errorMessage != string.Empty)
                 {
                     // An error with this prefix does not block the order when the station is
                     // valid; the order goes on with no message. The same prefix without a valid
                     // station stops silently, and any other error is shown.
-                    if (쌖싣.StartsWith(b.wn.싻싻()) && blValidStation)
+                    if (errorMessage.StartsWith(b.wn.싻싻()) && blValidStation)
                     {
                         ErrorMsg = string.Empty; 
                     }
-                    else if (쌖싣.StartsWith(b.wn.싻싻()))
+                    else if (errorMessage.StartsWith(b.wn.싻싻()))
                     {
                         ErrorMsg = string.Empty;
                         return;
                     }
                     else
                     {
-                        ErrorMsg = 쌖싣;
+                        ErrorMsg = errorMessage;
                         return;
                     }
 
 
                 }
 
-                쌖싣 = string.Empty;
+                errorMessage = string.Empty;
 
-                Validations.ValidateRetention1(appid, retType, ref 쌖싣, ref 쌖싈, 'N');
-                if (쌖싣 != string.Empty)
+                Validations.ValidateRetention1(appid, retType, ref errorMessage, ref messageCategory, 'N');
+                if (errorMessage != string.Empty)
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                     return;
                 }
 
-                쌖싣 = string.Empty;
+                errorMessage = string.Empty;
 
-                Validations.ValidateOrderType1(appid, ref 쌖싣, ref 쌖싈);
-                if (쌖싣 != string.Empty)
+                Validations.ValidateOrderType1(appid, ref errorMessage, ref messageCategory);
+                if (errorMessage != string.Empty)
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                     return;
                 }
 
@@ -295,21 +295,21 @@ namespace CommonFrontEnd.ViewModel.Order
     #region Client Type - Business Validation
                 // Clears any message left by earlier steps, so a warning that is confirmed here
                 // does not stay on screen.
-                쌖싣 = string.Empty;
+                errorMessage = string.Empty;
 
                 ErrorMsg = string.Empty;
 
-                Validations.ValidateClientTypeBussinessValidation(Convert.ToString(scripCode), clientId, clientType, ref 쌖싣,ref 쌖싈);
+                Validations.ValidateClientTypeBussinessValidation(Convert.ToString(scripCode), clientId, clientType, ref errorMessage,ref messageCategory);
 
-                if (쌖싣 != string.Empty)
+                if (errorMessage != string.Empty)
                 {
                     // Only this category of result asks the user. Any other non-empty result from
                     // this check is ignored, and the order goes on.
-                    if (쌖싈 == b.wn.심슥())
+                    if (messageCategory == b.wn.심슥())
                     {
-                        쌖싣 += b.wn.싨싔();
+                        errorMessage += b.wn.싨싔();
 
-                        MessageBoxResult result = MessageBox.Show(쌖싣, b.wn.싊쌆(), MessageBoxButton.YesNo, MessageBoxImage.Warning);
+                        MessageBoxResult result = MessageBox.Show(errorMessage, b.wn.싊쌆(), MessageBoxButton.YesNo, MessageBoxImage.Warning);
                         if (MessageBoxResult.No == result)
                         {
                             return;
@@ -318,15 +318,15 @@ namespace CommonFrontEnd.ViewModel.Order
                 }
     #endregion
 
-                쌖싣 = string.Empty;
+                errorMessage = string.Empty;
 
                 // Entitlement checks run on the built model, not on the raw fields. That is why
                 // they come after ModelCreation.
-                bool blEntitlement = Validations.TraderEntitlementValidations(orderModel, ref 쌖싣, b.wn.쌉싪());
+                bool blEntitlement = Validations.TraderEntitlementValidations(orderModel, ref errorMessage, b.wn.쌉싪());
 
                 if (!blEntitlement)
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                     return;
                 }
 
@@ -334,7 +334,7 @@ namespace CommonFrontEnd.ViewModel.Order
                 // setting ErrorMsg, so any message has to come from the check itself.
                 if (orderModel?.Segment == b.wn.슶쌞())
                 {
-                    bool blAsmGsm1 = Validations.ValidateASMGSM1(orderModel.ScripCode, orderModel.Segment, b.wn.싏싶(), ref 쌖싈);
+                    bool blAsmGsm1 = Validations.ValidateASMGSM1(orderModel.ScripCode, orderModel.Segment, b.wn.싏싶(), ref messageCategory);
 
                     if (!blAsmGsm1)
                     {
@@ -343,17 +343,17 @@ namespace CommonFrontEnd.ViewModel.Order
                 }
 
 
-                bool blqtyAndValueReached = Validations.OrderSettingValidationForQtyAndValue(orderModel, ref 쌖싣, ref 쌖싈);
+                bool blqtyAndValueReached = Validations.OrderSettingValidationForQtyAndValue(orderModel, ref errorMessage, ref messageCategory);
 
                 // A false result in the warning category can be overridden by answering Yes. Any
                 // other false result shows a stop box and blocks the order.
                 if (!blqtyAndValueReached)
                 {
-                    if (쌖싈 == b.wn.싽싓())
+                    if (messageCategory == b.wn.싽싓())
                     {
-                        쌖싣 += b.wn.싨슼();
+                        errorMessage += b.wn.싨슼();
 
-                        MessageBoxResult result = MessageBox.Show(쌖싣, b.wn.심슥(), MessageBoxButton.YesNo, MessageBoxImage.Question);
+                        MessageBoxResult result = MessageBox.Show(errorMessage, b.wn.심슥(), MessageBoxButton.YesNo, MessageBoxImage.Question);
                         if (MessageBoxResult.No == result)
                         {
                             return;
@@ -361,24 +361,24 @@ namespace CommonFrontEnd.ViewModel.Order
                     }
                     else
                     {
-                        MessageBox.Show(쌖싣, b.wn.싂싼(), MessageBoxButton.OK, MessageBoxImage.Stop);
+                        MessageBox.Show(errorMessage, b.wn.싂싼(), MessageBoxButton.OK, MessageBoxImage.Stop);
 
                         return;
                     }
                 }
-                쌖싣 = string.Empty;
+                errorMessage = string.Empty;
 
                 // Same rule as the quantity and value check: a warning can be confirmed, and
                 // anything else blocks.
-                bool blclientLimitReached = Validations.OrderSettingValidationForShirtClientLimit(orderModel, ref 쌖싣, ref 쌖싈);
+                bool blclientLimitReached = Validations.OrderSettingValidationForShirtClientLimit(orderModel, ref errorMessage, ref messageCategory);
 
                 if (!blclientLimitReached)
                 {
-                    if (쌖싈 == b.wn.싽싓())
+                    if (messageCategory == b.wn.싽싓())
                     {
-                        쌖싣 += b.wn.싨슼();
+                        errorMessage += b.wn.싨슼();
 
-                        MessageBoxResult result = MessageBox.Show(쌖싣, b.wn.심슥(), MessageBoxButton.YesNo, MessageBoxImage.Question);
+                        MessageBoxResult result = MessageBox.Show(errorMessage, b.wn.심슥(), MessageBoxButton.YesNo, MessageBoxImage.Question);
                         if (MessageBoxResult.No == result)
                         {
                             return;
@@ -386,25 +386,25 @@ namespace CommonFrontEnd.ViewModel.Order
                     }
                     else
                     {
-                        MessageBox.Show(쌖싣, b.wn.싂싼(), MessageBoxButton.OK, MessageBoxImage.Stop);
+                        MessageBox.Show(errorMessage, b.wn.싂싼(), MessageBoxButton.OK, MessageBoxImage.Stop);
 
                         return;
                     }
 
                 }
 
-                    쌖싣 = string.Empty;
+                    errorMessage = string.Empty;
 
-                // The final confirmation message replaces anything left in 쌖싣.
-                쌖싣 = b.wn.쌉쌗();
+                // The final confirmation message replaces anything left in errorMessage.
+                errorMessage = b.wn.쌉쌗();
 
-                // 쌖싈 still holds the category set by the last limit check. Whether the final
+                // messageCategory still holds the category set by the last limit check. Whether the final
                 // prompt appears therefore depends on those checks, not on a fresh value.
-                if (쌖싈 == b.wn.싽싓() || 쌖싈 == b.wn.슱())
+                if (messageCategory == b.wn.싽싓() || messageCategory == b.wn.슱())
                 {
-                    쌖싣 += b.wn.싨슼();
+                    errorMessage += b.wn.싨슼();
 
-                    MessageBoxResult result = MessageBox.Show(쌖싣, b.wn.쌢쌑(), MessageBoxButton.YesNo, MessageBoxImage.Question);
+                    MessageBoxResult result = MessageBox.Show(errorMessage, b.wn.쌢쌑(), MessageBoxButton.YesNo, MessageBoxImage.Question);
 
                     if (MessageBoxResult.No == result)
                     {
@@ -443,19 +443,19 @@ namespace CommonFrontEnd.ViewModel.Order
         /// </summary>
         public static void CloseOrderCommandHandler(object obj)
         {
-            // Takes the first open NormalOrderEntry window. It is also stored in 쌖쌄, which
+            // Takes the first open NormalOrderEntry window. It is also stored in orderEntryWindow, which
             // AddOrderCommandHandler uses for focus.
-            쌖쌄 = Application.Current.Windows.OfType<NormalOrderEntry>().FirstOrDefault();
-            CommonFunctions.SetWindowsLocation(쌖쌄);
-            if (쌖쌄.Owner != null)
+            orderEntryWindow = Application.Current.Windows.OfType<NormalOrderEntry>().FirstOrDefault();
+            CommonFunctions.SetWindowsLocation(orderEntryWindow);
+            if (orderEntryWindow.Owner != null)
             {
-                쌖쌄.Owner.IsEnabled = true;
-                쌖쌄.Owner.Focus();
-                쌖쌄.Owner.Activate();
+                orderEntryWindow.Owner.IsEnabled = true;
+                orderEntryWindow.Owner.Focus();
+                orderEntryWindow.Owner.Activate();
             }
             // The window is removed from the window dictionary before it is hidden.
-            CommonFunctions.RemoveFromWindowsDict(쌖쌄?.Name);
-            쌖쌄?.Hide();
+            CommonFunctions.RemoveFromWindowsDict(orderEntryWindow?.Name);
+            orderEntryWindow?.Hide();
             MainWindowVM.FocusOnMainWindow();
         }
 

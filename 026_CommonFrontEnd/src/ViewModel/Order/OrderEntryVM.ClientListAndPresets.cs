@@ -585,7 +585,7 @@ namespace CommonFrontEnd.ViewModel.Order
             // The code stays -1 for any segment not listed, which leads to the error message
             // below.
             long code = -1;
-            쌖쌄?.쌇쌋?.Focus();
+            orderEntryWindow?.쌇쌋?.Focus();
             if (ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Equity.ToString() || ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Debt.ToString() || ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.EGR.ToString() || ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.NEquity.ToString())
             {
                 code = Convert.ToInt64(ScripSelectedCode);
@@ -603,22 +603,22 @@ namespace CommonFrontEnd.ViewModel.Order
             }
             else
             {
-                쌖싣 = string.Empty;
+                errorMessage = string.Empty;
                 // An empty message after validation means the login is allowed to trade this code.
-                CommonFrontEnd.Common.Validations.ValidateSegLoginForOrders1(Convert.ToString(code), ref 쌖싣, ref 쌖싈, false);
-                if (쌖싣 != string.Empty)
+                CommonFrontEnd.Common.Validations.ValidateSegLoginForOrders1(Convert.ToString(code), ref errorMessage, ref messageCategory, false);
+                if (errorMessage != string.Empty)
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                 }
                 else
                 {
-                    쌖쌄 = Application.Current.Windows.OfType<CommonFrontEnd.View.Order.NormalOrderEntry>().FirstOrDefault();
-                    if (쌖쌄 != null)
+                    orderEntryWindow = Application.Current.Windows.OfType<CommonFrontEnd.View.Order.NormalOrderEntry>().FirstOrDefault();
+                    if (orderEntryWindow != null)
                     {
                         // The window entry is removed and added again, so the dictionary holds the
                         // current window instance.
-                        CommonFrontEnd.Common.CommonFunctions.RemoveFromWindowsDict(쌖쌄?.Name);
-                        CommonFrontEnd.Common.CommonFunctions.AddInWindowsDict(쌖쌄);
+                        CommonFrontEnd.Common.CommonFunctions.RemoveFromWindowsDict(orderEntryWindow?.Name);
+                        CommonFrontEnd.Common.CommonFunctions.AddInWindowsDict(orderEntryWindow);
                     }
                     // The price request takes an int, so the code must fit in Int32.
                     CommonFrontEnd.Common.CommonFunctions.CallBestFiveUsingScripCode(Convert.ToInt32(code));

@@ -602,14 +602,14 @@ namespace CommonFrontEnd.ViewModel.Order
 
             // Reset before validating so a message from an earlier keystroke is never reported
             // again when the new quantity passes.
-            쌖싣 = string.Empty;
-            CommonFrontEnd.Common.Validations.ValidateQuantity1(Convert.ToString(c), qty, ref 쌖싣, ref 쌖싈);
+            errorMessage = string.Empty;
+            CommonFrontEnd.Common.Validations.ValidateQuantity1(Convert.ToString(c), qty, ref errorMessage, ref messageCategory);
 
             // ErrorMsg is written on every call, either with the new message or cleared, so the
             // screen always reflects the last entry only.
-            if (쌖싣 != string.Empty)
+            if (errorMessage != string.Empty)
             {
-                ErrorMsg = 쌖싣;
+                ErrorMsg = errorMessage;
             }
             else
             {
@@ -744,11 +744,11 @@ namespace CommonFrontEnd.ViewModel.Order
             {
                 // The normal entry window is removed from the window dictionary and then added
                 // again. This keeps a single, current entry for it instead of a duplicate.
-                쌖쌄 = Application.Current.Windows.OfType<CommonFrontEnd.View.Order.NormalOrderEntry>().FirstOrDefault();
-                if (쌖쌄 != null)
+                orderEntryWindow = Application.Current.Windows.OfType<CommonFrontEnd.View.Order.NormalOrderEntry>().FirstOrDefault();
+                if (orderEntryWindow != null)
                 {
-                    CommonFrontEnd.Common.CommonFunctions.RemoveFromWindowsDict(쌖쌄?.Name);
-                    CommonFrontEnd.Common.CommonFunctions.AddInWindowsDict(쌖쌄);
+                    CommonFrontEnd.Common.CommonFunctions.RemoveFromWindowsDict(orderEntryWindow?.Name);
+                    CommonFrontEnd.Common.CommonFunctions.AddInWindowsDict(orderEntryWindow);
                 }
 
                 // Only one slicing window is used. An existing one is reused and re-owned by the

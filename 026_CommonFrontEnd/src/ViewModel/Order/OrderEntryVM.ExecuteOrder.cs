@@ -33,12 +33,12 @@ namespace CommonFrontEnd.ViewModel.Order
             ErrorMsg = string.Empty;
             // Moves focus to the Cancel button first, so a repeated Enter on the submit control
             // does not submit the same order again while this runs.
-            쌖쌄?.btnCancel?.Focus();
+            orderEntryWindow?.btnCancel?.Focus();
             try
             {
                 long doscode;
-                쌖싣 = string.Empty;
-                쌖싈 = string.Empty;
+                errorMessage = string.Empty;
+                messageCategory = string.Empty;
                 bool falseFlag = false;
                 bool trueFlag = true;
                 string ordType = LangMgr.GetInstance.objOrderType();
@@ -136,158 +136,158 @@ namespace CommonFrontEnd.ViewModel.Order
                 }
                 if (objOrderModel.IsBOWOrder)
                 {
-                    쌖싣 = string.Empty;
+                    errorMessage = string.Empty;
                     // BOW orders are refused when this status check returns true; the message
                     // shown is the BOW login text.
                     if (CommonFrontEnd.Common.Validations.CheckBOWLoggedinStatus())
                     {
-                        쌖싣 = Application.Current.Resources["slBOWLogin"].ToString();
+                        errorMessage = Application.Current.Resources["slBOWLogin"].ToString();
                     }
 
-                    if (쌖싣 != string.Empty)
+                    if (errorMessage != string.Empty)
                     {
-                        ErrorMsg = 쌖싣;
+                        ErrorMsg = errorMessage;
                         return;
                     }
                 }
-                // Every check below follows the same pattern: clear 쌖싣, call the check, and stop
-                // on any non-empty 쌖싣. The order of the checks sets which error the user sees
+                // Every check below follows the same pattern: clear errorMessage, call the check, and stop
+                // on any non-empty errorMessage. The order of the checks sets which error the user sees
                 // first.
-                쌖싣 = string.Empty;
-                CommonFrontEnd.Common.Validations.ValidateScripCode1(Convert.ToString(doscode), ref 쌖싣, ref 쌖싈);
-                if (쌖싣 != string.Empty)
+                errorMessage = string.Empty;
+                CommonFrontEnd.Common.Validations.ValidateScripCode1(Convert.ToString(doscode), ref errorMessage, ref messageCategory);
+                if (errorMessage != string.Empty)
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                     return;
                 }
-                쌖싣 = string.Empty;
-                CommonFrontEnd.Common.Validations.ValidateSegLoginForOrders1(Convert.ToString(doscode), ref 쌖싣, ref 쌖싈, objOrderModel.IsBOWOrder);
-                if (쌖싣 != string.Empty)
+                errorMessage = string.Empty;
+                CommonFrontEnd.Common.Validations.ValidateSegLoginForOrders1(Convert.ToString(doscode), ref errorMessage, ref messageCategory, objOrderModel.IsBOWOrder);
+                if (errorMessage != string.Empty)
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                     return;
                 }
-                쌖싣 = string.Empty;
-                CommonFrontEnd.Common.Validations.ValidateScripID1(scripId, ref 쌖싣, ref 쌖싈);
-                if (쌖싣 != string.Empty)
+                errorMessage = string.Empty;
+                CommonFrontEnd.Common.Validations.ValidateScripID1(scripId, ref errorMessage, ref messageCategory);
+                if (errorMessage != string.Empty)
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                     return;
                 }
-                쌖싣 = string.Empty;
-                CommonFrontEnd.Common.Validations.ValidateScodeVsScripId1(Convert.ToString(doscode), scripId, ref 쌖싣, ref 쌖싈);
-                if (쌖싣 != string.Empty)
+                errorMessage = string.Empty;
+                CommonFrontEnd.Common.Validations.ValidateScodeVsScripId1(Convert.ToString(doscode), scripId, ref errorMessage, ref messageCategory);
+                if (errorMessage != string.Empty)
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                     return;
                 }
-                쌖싣 = string.Empty;
-                CommonFrontEnd.Common.Validations.ValidateBuySellField1(buysell, ref 쌖싣, ref 쌖싈);
-                if (쌖싣 != string.Empty)
+                errorMessage = string.Empty;
+                CommonFrontEnd.Common.Validations.ValidateBuySellField1(buysell, ref errorMessage, ref messageCategory);
+                if (errorMessage != string.Empty)
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                     return;
                 }
-                쌖싣 = string.Empty;
-                CommonFrontEnd.Common.Validations.ValidateQuantity1(Convert.ToString(doscode), qty, ref 쌖싣, ref 쌖싈);
-                if (쌖싣 != string.Empty)
+                errorMessage = string.Empty;
+                CommonFrontEnd.Common.Validations.ValidateQuantity1(Convert.ToString(doscode), qty, ref errorMessage, ref messageCategory);
+                if (errorMessage != string.Empty)
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                     return;
                 }
-                쌖싣 = string.Empty;
-                CommonFrontEnd.Common.Validations.VaildateQtyAdditional(Convert.ToString(doscode), revQty, qty, ordType, ref 쌖싣, ref 쌖싈);
-                if (쌖싣 != string.Empty)
+                errorMessage = string.Empty;
+                CommonFrontEnd.Common.Validations.VaildateQtyAdditional(Convert.ToString(doscode), revQty, qty, ordType, ref errorMessage, ref messageCategory);
+                if (errorMessage != string.Empty)
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                     return;
                 }
-                쌖싣 = string.Empty;
-                CommonFrontEnd.Common.Validations.VaildateRevealQuantity1(Convert.ToString(doscode), revQty, qty, ref 쌖싣, ref 쌖싈);
-                if (쌖싣 != string.Empty)
+                errorMessage = string.Empty;
+                CommonFrontEnd.Common.Validations.VaildateRevealQuantity1(Convert.ToString(doscode), revQty, qty, ref errorMessage, ref messageCategory);
+                if (errorMessage != string.Empty)
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                     return;
                 }
                 // The indexer throws KeyNotFoundException if doscode is not in the master
                 // dictionary; the catch below then only logs it. A statergyID other than -1 marks
                 // a strategy scrip, whose order type is checked separately.
                 if(CommonFrontEnd.SharedMemories.MasterSharedMemory.objScripMasterDictAll[doscode].statergyID != -1){
-                    쌖싣 = string.Empty;
-                    CommonFrontEnd.Common.Validations.ValidateOrderTypeforStatergy(LangMgr.GetInstance.objOrderType(), ref 쌖싣, ref 쌖싈);
-                    if (쌖싣 != string.Empty)
+                    errorMessage = string.Empty;
+                    CommonFrontEnd.Common.Validations.ValidateOrderTypeforStatergy(LangMgr.GetInstance.objOrderType(), ref errorMessage, ref messageCategory);
+                    if (errorMessage != string.Empty)
                     {
-                        ErrorMsg = 쌖싣;
+                        ErrorMsg = errorMessage;
                         return;
                     }
                 }
-                쌖싣 = string.Empty;
+                errorMessage = string.Empty;
                 // This check can also just warn. A business-error category asks Yes/No, and Yes
-                // carries on. Any other category that sets 쌖싣 falls through silently, without
+                // carries on. Any other category that sets errorMessage falls through silently, without
                 // setting ErrorMsg or returning.
                 ErrorMsg = string.Empty;
-                CommonFrontEnd.Common.Validations.ValidateClientTypeBussinessValidation(Convert.ToString(doscode), clientType, ClientID, ref 쌖싣, ref 쌖싈);
-                if (쌖싣 != string.Empty)
+                CommonFrontEnd.Common.Validations.ValidateClientTypeBussinessValidation(Convert.ToString(doscode), clientType, ClientID, ref errorMessage, ref messageCategory);
+                if (errorMessage != string.Empty)
                 {
-                    if (쌖싈 == LangMgr.GetInstance.objBusinessError())
+                    if (messageCategory == LangMgr.GetInstance.objBusinessError())
                     {
-                        쌖싣 += Application.Current.Resources["slContinue"].ToString();
-                        System.Windows.MessageBoxResult result1 = System.Windows.MessageBox.Show(쌖싣, Application.Current.Resources["MesErrCap"].ToString(), System.Windows.MessageBoxButton.YesNo, MessageBoxImage.Exclamation);
+                        errorMessage += Application.Current.Resources["slContinue"].ToString();
+                        System.Windows.MessageBoxResult result1 = System.Windows.MessageBox.Show(errorMessage, Application.Current.Resources["MesErrCap"].ToString(), System.Windows.MessageBoxButton.YesNo, MessageBoxImage.Exclamation);
                         if (System.Windows.MessageBoxResult.No == result1)
                         {
                             return;
                         }
                     }
                 }
-                쌖싣 = string.Empty;
-                CommonFrontEnd.Common.Validations.ValidateMarketProtectionPercentageUI(Convert.ToString(doscode), mktpt, ref 쌖싣, ref 쌖싈);
-                if (쌖싣 != string.Empty)
+                errorMessage = string.Empty;
+                CommonFrontEnd.Common.Validations.ValidateMarketProtectionPercentageUI(Convert.ToString(doscode), mktpt, ref errorMessage, ref messageCategory);
+                if (errorMessage != string.Empty)
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                     return;
                 }
-                쌖싣 = string.Empty;
+                errorMessage = string.Empty;
                 if (objOrderModel.IsBOWOrder)
                 {
-                    CommonFrontEnd.Common.Validations.ValidateBOWClientId(ClientID, ref 쌖싣, ref 쌖싈);
-                    if (쌖싣 != string.Empty)
+                    CommonFrontEnd.Common.Validations.ValidateBOWClientId(ClientID, ref errorMessage, ref messageCategory);
+                    if (errorMessage != string.Empty)
                     {
-                        ErrorMsg = 쌖싣;
+                        ErrorMsg = errorMessage;
                         return;
                     }
                 }
                 else
                 {
-                    CommonFrontEnd.Common.Validations.ValidateClientID1(ClientID, ref 쌖싣, ref 쌖싈);
-                    if (쌖싣 != string.Empty)
+                    CommonFrontEnd.Common.Validations.ValidateClientID1(ClientID, ref errorMessage, ref messageCategory);
+                    if (errorMessage != string.Empty)
                     {
-                        ErrorMsg = 쌖싣;
+                        ErrorMsg = errorMessage;
                         return;
                     }
                 }
-                쌖싣 = string.Empty;
-                CommonFrontEnd.Common.Validations.ValidateClientType1(clientType, ClientID, ref 쌖싣, ref 쌖싈);
-                if (쌖싣 != string.Empty)
+                errorMessage = string.Empty;
+                CommonFrontEnd.Common.Validations.ValidateClientType1(clientType, ClientID, ref errorMessage, ref messageCategory);
+                if (errorMessage != string.Empty)
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                     return;
                 }
-                쌖싣 = string.Empty;
-                CommonFrontEnd.Common.Validations.ValidateClientTypeVsClientIDBusiness(ClientID, clientType, ref 쌖싣, ref 쌖싈);
-                if (쌖싣 != string.Empty)
+                errorMessage = string.Empty;
+                CommonFrontEnd.Common.Validations.ValidateClientTypeVsClientIDBusiness(ClientID, clientType, ref errorMessage, ref messageCategory);
+                if (errorMessage != string.Empty)
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                     return;
                 }
-                쌖싣 = string.Empty;
+                errorMessage = string.Empty;
                 // The CP code check can rewrite clientType and cpcode through ref. Everything
                 // after it, including ModelCreation, uses the rewritten values.
-                bool flag = CommonFrontEnd.Common.Validations.ValidateCPCode1(Convert.ToString(doscode), ref clientType, LangMgr.GetInstance.objOrderType(), ref cpcode, ref 쌖싣, ref 쌖싈, LangMgr.GetInstance.objCPIsCompulsory());
-                if (쌖싣 != string.Empty)
+                bool flag = CommonFrontEnd.Common.Validations.ValidateCPCode1(Convert.ToString(doscode), ref clientType, LangMgr.GetInstance.objOrderType(), ref cpcode, ref errorMessage, ref messageCategory, LangMgr.GetInstance.objCPIsCompulsory());
+                if (errorMessage != string.Empty)
                 {
                     // An "institution not available" message never shows an error. The returned
                     // flag alone decides whether to go on or to stop quietly.
-                    if (쌖싣.StartsWith(LangMgr.GetInstance.objInstNotAvailable()))
+                    if (errorMessage.StartsWith(LangMgr.GetInstance.objInstNotAvailable()))
                     {
                         if (flag)
                         {
@@ -301,34 +301,34 @@ namespace CommonFrontEnd.ViewModel.Order
                     }
                     else
                     {
-                        ErrorMsg = 쌖싣;
+                        ErrorMsg = errorMessage;
                         return;
                     }
                 }
-                쌖싣 = string.Empty;
-                // For NEquity, the segment name goes into 쌖싣 before the retention check as an
-                // input. This is why 쌖싣 is not empty here going in; the check is expected to clear
+                errorMessage = string.Empty;
+                // For NEquity, the segment name goes into errorMessage before the retention check as an
+                // input. This is why errorMessage is not empty here going in; the check is expected to clear
                 // it or replace it with an error.
                 if (scrip == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.NEquity.ToString())
-                    쌖싣 = CommonFrontEnd.Common.Enumerations.Order.ScripSegment.NEquity.ToString();
-                CommonFrontEnd.Common.Validations.ValidateRetention1(LangMgr.GetInstance.objOrderType(), retType, ref 쌖싣, ref 쌖싈, 'N');
-                if (쌖싣 != string.Empty)
+                    errorMessage = CommonFrontEnd.Common.Enumerations.Order.ScripSegment.NEquity.ToString();
+                CommonFrontEnd.Common.Validations.ValidateRetention1(LangMgr.GetInstance.objOrderType(), retType, ref errorMessage, ref messageCategory, 'N');
+                if (errorMessage != string.Empty)
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                     return;
                 }
-                쌖싣 = string.Empty;
-                CommonFrontEnd.Common.Validations.ValidateOrderType1(LangMgr.GetInstance.objOrderType(), ref 쌖싣, ref 쌖싈);
-                if (쌖싣 != string.Empty)
+                errorMessage = string.Empty;
+                CommonFrontEnd.Common.Validations.ValidateOrderType1(LangMgr.GetInstance.objOrderType(), ref errorMessage, ref messageCategory);
+                if (errorMessage != string.Empty)
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                     return;
                 }
-                쌖싣 = string.Empty;
-                CommonFrontEnd.Common.Validations.ValidatePriceAdditionalMarketpicture(Convert.ToString(doscode), scrip, buysell, mode, rate, ordType, ref 쌖싣, ref 쌖싈);
-                if (쌖싣 != string.Empty)
+                errorMessage = string.Empty;
+                CommonFrontEnd.Common.Validations.ValidatePriceAdditionalMarketpicture(Convert.ToString(doscode), scrip, buysell, mode, rate, ordType, ref errorMessage, ref messageCategory);
+                if (errorMessage != string.Empty)
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                     return;
                 }
                 // Split orders must match the instruction chosen in 싢싔. The indexer throws if that
@@ -346,13 +346,13 @@ namespace CommonFrontEnd.ViewModel.Order
 
                     objOrderModel.SplitID = 싢싔;
                     objOrderModel.isInstOrder = true;
-                    쌖싣 = string.Empty;
+                    errorMessage = string.Empty;
                     if (CommonFrontEnd.ViewModel.MainWindowVM.GetInstance.InstructionMemory[objOrderModel.SplitID].BuyOrSell != buysell)
                     {
-                        쌖싣 = Application.Current.Resources["slWrongBuySell"].ToString();
-                        if (쌖싣 != string.Empty)
+                        errorMessage = Application.Current.Resources["slWrongBuySell"].ToString();
+                        if (errorMessage != string.Empty)
                         {
-                            ErrorMsg = 쌖싣;
+                            ErrorMsg = errorMessage;
                             return;
                         }
                     }
@@ -431,10 +431,10 @@ namespace CommonFrontEnd.ViewModel.Order
                     // which reaches the catch.
                     if (Convert.ToInt64(qty) > 999999999)
                     {
-                        쌖싣 = Application.Current.Resources["slWrongQty"].ToString();
-                        if (쌖싣 != string.Empty)
+                        errorMessage = Application.Current.Resources["slWrongQty"].ToString();
+                        if (errorMessage != string.Empty)
                         {
-                            ErrorMsg = 쌖싣;
+                            ErrorMsg = errorMessage;
                             return;
                         }
                     }
@@ -443,10 +443,10 @@ namespace CommonFrontEnd.ViewModel.Order
                     // compared with the instruction's scrip code.
                     if (scrip != CommonFrontEnd.Common.Enumerations.Order.ScripSegment.NEquity.ToString() && CommonFrontEnd.ViewModel.MainWindowVM.GetInstance.InstructionMemory[objOrderModel.SplitID].ScripCode != doscode.ToString())
                     {
-                        쌖싣 = Application.Current.Resources["slWrongScrip"].ToString();
-                        if (쌖싣 != string.Empty)
+                        errorMessage = Application.Current.Resources["slWrongScrip"].ToString();
+                        if (errorMessage != string.Empty)
                         {
-                            ErrorMsg = 쌖싣;
+                            ErrorMsg = errorMessage;
                             return;
                         }
                     }
@@ -470,31 +470,31 @@ namespace CommonFrontEnd.ViewModel.Order
                 if (!objOrderModel.IsBOWOrder)
                 {
 
-                    쌖싣 = string.Empty;
-                    bool flags6 = CommonFrontEnd.Common.Validations.TraderEntitlementValidations(objOrderModel, ref 쌖싣, LangMgr.GetInstance.objEntitlementCode());
+                    errorMessage = string.Empty;
+                    bool flags6 = CommonFrontEnd.Common.Validations.TraderEntitlementValidations(objOrderModel, ref errorMessage, LangMgr.GetInstance.objEntitlementCode());
                     if (!flags6)
                     {
-                        ErrorMsg = 쌖싣;
+                        ErrorMsg = errorMessage;
                         return;
                     }
 
                     if (objOrderModel?.Segment == LangMgr.GetInstance.objScrEquity())
                     {
-                        bool blnValidate = CommonFrontEnd.Common.Validations.ValidateASMGSM1(objOrderModel.ScripCode, objOrderModel.Segment, LangMgr.GetInstance.objCPIsCompulsory(), ref 쌖싈);
+                        bool blnValidate = CommonFrontEnd.Common.Validations.ValidateASMGSM1(objOrderModel.ScripCode, objOrderModel.Segment, LangMgr.GetInstance.objCPIsCompulsory(), ref messageCategory);
                         if (!blnValidate)
                         {
                             return;
                         }
                     }
-                    bool flags3 = CommonFrontEnd.Common.Validations.OrderSettingValidationForQtyAndValue(objOrderModel, ref 쌖싣, ref 쌖싈);
+                    bool flags3 = CommonFrontEnd.Common.Validations.OrderSettingValidationForQtyAndValue(objOrderModel, ref errorMessage, ref messageCategory);
                     if (!flags3)
                     {
                         // A QV-category failure is only a warning that the user may accept. Any
                         // other failure shows a message box and stops.
-                        if (쌖싈 == LangMgr.GetInstance.objQVErr())
+                        if (messageCategory == LangMgr.GetInstance.objQVErr())
                         {
-                            쌖싣 += Application.Current.Resources["slContinue"].ToString();
-                            System.Windows.MessageBoxResult result1 = System.Windows.MessageBox.Show(쌖싣, LangMgr.GetInstance.objBusinessError(), System.Windows.MessageBoxButton.YesNo, System.Windows.MessageBoxImage.Question);
+                            errorMessage += Application.Current.Resources["slContinue"].ToString();
+                            System.Windows.MessageBoxResult result1 = System.Windows.MessageBox.Show(errorMessage, LangMgr.GetInstance.objBusinessError(), System.Windows.MessageBoxButton.YesNo, System.Windows.MessageBoxImage.Question);
                             if (System.Windows.MessageBoxResult.No == result1)
                             {
                                 return;
@@ -502,19 +502,19 @@ namespace CommonFrontEnd.ViewModel.Order
                         }
                         else
                         {
-                            System.Windows.MessageBox.Show(쌖싣, Application.Current.Resources["MesVldCap"].ToString(), System.Windows.MessageBoxButton.OK, MessageBoxImage.Hand);
+                            System.Windows.MessageBox.Show(errorMessage, Application.Current.Resources["MesVldCap"].ToString(), System.Windows.MessageBoxButton.OK, MessageBoxImage.Hand);
                             return;
                         }
                     }
 
-                    쌖싣 = string.Empty;
-                    bool flags4 = CommonFrontEnd.Common.Validations.OrderSettingValidationForShirtClientLimit(objOrderModel, ref 쌖싣, ref 쌖싈);
+                    errorMessage = string.Empty;
+                    bool flags4 = CommonFrontEnd.Common.Validations.OrderSettingValidationForShirtClientLimit(objOrderModel, ref errorMessage, ref messageCategory);
                     if (!flags4)
                     {
-                        if (쌖싈 == LangMgr.GetInstance.objQVErr())
+                        if (messageCategory == LangMgr.GetInstance.objQVErr())
                         {
-                            쌖싣 += Application.Current.Resources["slContinue"].ToString();
-                            System.Windows.MessageBoxResult result1 = System.Windows.MessageBox.Show(쌖싣, LangMgr.GetInstance.objBusinessError(), System.Windows.MessageBoxButton.YesNo, System.Windows.MessageBoxImage.Question);
+                            errorMessage += Application.Current.Resources["slContinue"].ToString();
+                            System.Windows.MessageBoxResult result1 = System.Windows.MessageBox.Show(errorMessage, LangMgr.GetInstance.objBusinessError(), System.Windows.MessageBoxButton.YesNo, System.Windows.MessageBoxImage.Question);
                             if (System.Windows.MessageBoxResult.No == result1)
                             {
                                 return;
@@ -522,7 +522,7 @@ namespace CommonFrontEnd.ViewModel.Order
                         }
                         else
                         {
-                            System.Windows.MessageBox.Show(쌖싣, Application.Current.Resources["MesVldCap"].ToString(), System.Windows.MessageBoxButton.OK, MessageBoxImage.Hand);
+                            System.Windows.MessageBox.Show(errorMessage, Application.Current.Resources["MesVldCap"].ToString(), System.Windows.MessageBoxButton.OK, MessageBoxImage.Hand);
                             return;
                         }
                     }
@@ -533,10 +533,10 @@ namespace CommonFrontEnd.ViewModel.Order
                 {
                     if (Convert.ToInt32(qty) > Convert.ToInt64(CommonFrontEnd.ViewModel.MainWindowVM.GetInstance.InstructionMemory[objOrderModel.SplitID].PendingQuantity))
                     {
-                        쌖싣 = Application.Current.Resources["slWrongSplitQty"].ToString();
-                        if (쌖싣 != string.Empty)
+                        errorMessage = Application.Current.Resources["slWrongSplitQty"].ToString();
+                        if (errorMessage != string.Empty)
                         {
-                            ErrorMsg = 쌖싣;
+                            ErrorMsg = errorMessage;
                             return;
                         }
                     }

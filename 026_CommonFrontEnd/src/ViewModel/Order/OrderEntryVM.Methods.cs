@@ -40,8 +40,8 @@ namespace CommonFrontEnd.ViewModel.Order
             Validate_Message = string.Empty;
             Message_Category = string.Empty;
             _EOErrorMsg = string.Empty;
-            쌖싣 = string.Empty;
-            쌖싈 = string.Empty;
+            errorMessage = string.Empty;
+            messageCategory = string.Empty;
             // The segment list and the first segment chosen, as the window first shows them.
             LoadOnStart();
         }
@@ -398,7 +398,7 @@ namespace CommonFrontEnd.ViewModel.Order
         private static UtilityOrderDetails GETInstance => UtilityOrderDetails.GETInstance;
 
         /// <summary>The window whose scrip name box the NSE scrip search fills.</summary>
-        private static NormalOrderEntry _OrderEntryWindow => 쌖쌄;
+        private static NormalOrderEntry _OrderEntryWindow => orderEntryWindow;
 
         /// <summary>The contract type of the weekly series.</summary>
         private static readonly string szMonth = b.wn.싏싐();

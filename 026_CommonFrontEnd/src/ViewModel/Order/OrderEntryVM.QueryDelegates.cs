@@ -479,18 +479,18 @@ namespace CommonFrontEnd.ViewModel.Order
                 // Application.Current.Windows may only be read on the UI thread, so this runs as a
                 // SendOrPostCallback posted to the dispatcher's context rather than on the
                 // caller's thread. The state argument is ignored. If no order-entry window is
-                // open, FirstOrDefault stores null, so readers of OrderEntryVM.쌖쌄 must check for null before
+                // open, FirstOrDefault stores null, so readers of OrderEntryVM.orderEntryWindow must check for null before
                 // using it. If several are open, only the first in the application's window
                 // collection is kept, and that order is not the on-screen stacking order.
-                OrderEntryVM.쌖쌄 = Application.Current.Windows.OfType<NormalOrderEntry>().FirstOrDefault();
+                OrderEntryVM.orderEntryWindow = Application.Current.Windows.OfType<NormalOrderEntry>().FirstOrDefault();
             }
 
             internal void 신(object state)
             {
-                // Same lookup as the other callback, under a second name. Both overwrite OrderEntryVM.쌖쌄 with
+                // Same lookup as the other callback, under a second name. Both overwrite OrderEntryVM.orderEntryWindow with
                 // whatever window is open when the callback runs, so the last callback to run
                 // wins. A null result also clears any window reference stored earlier.
-                OrderEntryVM.쌖쌄 = Application.Current.Windows.OfType<NormalOrderEntry>().FirstOrDefault();
+                OrderEntryVM.orderEntryWindow = Application.Current.Windows.OfType<NormalOrderEntry>().FirstOrDefault();
             }
 
             internal bool 신(KeyValuePair<long, BowClientProfilingModel> entry)

@@ -26,18 +26,18 @@ namespace CommonFrontEnd.ViewModel.Order
         /// </summary>
         private void onDoubleClickFunctionality()
         {
-            쌖쌄 = System.Windows.Application.Current.Windows.OfType<NormalOrderEntry>().FirstOrDefault();
-            if (쌖쌄 != null)
+            orderEntryWindow = System.Windows.Application.Current.Windows.OfType<NormalOrderEntry>().FirstOrDefault();
+            if (orderEntryWindow != null)
             {
-                CommonFunctions.RemoveFromWindowsDict(쌖쌄?.Name);
-                CommonFunctions.AddInWindowsDict(쌖쌄);
+                CommonFunctions.RemoveFromWindowsDict(orderEntryWindow?.Name);
+                CommonFunctions.AddInWindowsDict(orderEntryWindow);
             }
             // Repeats the lookup and re-registration above with the same result.
-            쌖쌄 = System.Windows.Application.Current.Windows.OfType<NormalOrderEntry>().FirstOrDefault();
-            if (쌖쌄 != null)
+            orderEntryWindow = System.Windows.Application.Current.Windows.OfType<NormalOrderEntry>().FirstOrDefault();
+            if (orderEntryWindow != null)
             {
-                CommonFunctions.RemoveFromWindowsDict(쌖쌄?.Name);
-                CommonFunctions.AddInWindowsDict(쌖쌄);
+                CommonFunctions.RemoveFromWindowsDict(orderEntryWindow?.Name);
+                CommonFunctions.AddInWindowsDict(orderEntryWindow);
             }
             scripNameSearch sharedSearchWindow = System.Windows.Application.Current.Windows.OfType<scripNameSearch>().FirstOrDefault();
 

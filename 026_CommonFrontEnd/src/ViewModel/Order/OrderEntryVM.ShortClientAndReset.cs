@@ -280,9 +280,9 @@ namespace CommonFrontEnd.ViewModel.Order
             }
             // Local navigation makes these indexes order focus only within this container. Tab
             // then cycles inside it instead of following window-wide indexes.
-            if (쌖쌄 != null)
+            if (orderEntryWindow != null)
             {
-                KeyboardNavigation.SetTabNavigation(쌖쌄, KeyboardNavigationMode.Local);
+                KeyboardNavigation.SetTabNavigation(orderEntryWindow, KeyboardNavigationMode.Local);
             }
         }
         /// <summary>

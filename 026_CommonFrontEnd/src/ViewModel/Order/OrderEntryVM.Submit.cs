@@ -147,203 +147,203 @@ namespace CommonFrontEnd.ViewModel.Order
             // Alternate-book orders need a live login there before any field checks run.
             if (ordermodel.IsBOWOrder == true)
             {
-                쌖싣 = string.Empty;
+                errorMessage = string.Empty;
                 if (Validations.CheckBOWLoggedinStatus())
                 {
-                    쌖싣 = MessageDisplay.BOWLoginErrMsg;
+                    errorMessage = MessageDisplay.BOWLoginErrMsg;
                 }
-                if (쌖싣 != string.Empty)
+                if (errorMessage != string.Empty)
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                     return;
                 }
             }
             // The shared message variable must be cleared before each step. Each check only
             // appends to it, and a non-empty value after the call means that step failed.
-            쌖싣 = string.Empty;
+            errorMessage = string.Empty;
             //1. Validate Scrip Code
-            Validations.ValidateScripCode1(Convert.ToString(scripCode), ref 쌖싣, ref queueNumber);
-            if (쌖싣 != string.Empty)
+            Validations.ValidateScripCode1(Convert.ToString(scripCode), ref errorMessage, ref queueNumber);
+            if (errorMessage != string.Empty)
             {
-                ErrorMsg = 쌖싣;
+                ErrorMsg = errorMessage;
                 return;
             }
             //2. Validate Segment vs Login
-            쌖싣 = string.Empty;
-            Validations.ValidateSegLoginForOrders1(scripCode.ToString(), ref 쌖싣, ref queueNumber, ordermodel.IsBOWOrder);
-            if (쌖싣 != string.Empty)
+            errorMessage = string.Empty;
+            Validations.ValidateSegLoginForOrders1(scripCode.ToString(), ref errorMessage, ref queueNumber, ordermodel.IsBOWOrder);
+            if (errorMessage != string.Empty)
             {
-                ErrorMsg = 쌖싣;
+                ErrorMsg = errorMessage;
                 return;
             }
             //3. Validate Scrip ID
 
-            쌖싣 = string.Empty;
-            Validations.ValidateScripID1(scripID, ref 쌖싣, ref queueNumber);
-            if (쌖싣 != string.Empty)
+            errorMessage = string.Empty;
+            Validations.ValidateScripID1(scripID, ref errorMessage, ref queueNumber);
+            if (errorMessage != string.Empty)
             {
-                ErrorMsg = 쌖싣;
+                ErrorMsg = errorMessage;
                 return;
             }
 
 
-            쌖싣 = string.Empty;
+            errorMessage = string.Empty;
             //4. Validate Complex Instruments
 
-            Validations.ValidateComplexInstrumentsForOrders(scripCode.ToString(), orderValidity, ref 쌖싣, ref queueNumber);
+            Validations.ValidateComplexInstrumentsForOrders(scripCode.ToString(), orderValidity, ref errorMessage, ref queueNumber);
 
-            if (쌖싣 != string.Empty)
+            if (errorMessage != string.Empty)
             {
-                ErrorMsg = 쌖싣;
+                ErrorMsg = errorMessage;
                 return;
             }
 
 
-            쌖싣 = string.Empty;
+            errorMessage = string.Empty;
             //5. Validate ScripCode vs ScripId
-            Validations.ValidateScodeVsScripId1(scripCode.ToString(), scripID, ref 쌖싣, ref queueNumber);
-            if (쌖싣 != string.Empty)
+            Validations.ValidateScodeVsScripId1(scripCode.ToString(), scripID, ref errorMessage, ref queueNumber);
+            if (errorMessage != string.Empty)
             {
-                ErrorMsg = 쌖싣;
+                ErrorMsg = errorMessage;
                 return;
             }
 
 
-            쌖싣 = string.Empty;
+            errorMessage = string.Empty;
             //6. Validate Buy Sell
-            Validations.ValidateBuySellField1(buySellInd, ref 쌖싣, ref queueNumber);
-            if (쌖싣 != string.Empty)
+            Validations.ValidateBuySellField1(buySellInd, ref errorMessage, ref queueNumber);
+            if (errorMessage != string.Empty)
             {
-                ErrorMsg = 쌖싣;
+                ErrorMsg = errorMessage;
                 return;
             }
 
 
-            쌖싣 = string.Empty;
+            errorMessage = string.Empty;
             //7. Validate Quantity
-            Validations.ValidateQuantity1(scripCode.ToString(), quantity, ref 쌖싣, ref queueNumber);
-            if (쌖싣 != string.Empty)
+            Validations.ValidateQuantity1(scripCode.ToString(), quantity, ref errorMessage, ref queueNumber);
+            if (errorMessage != string.Empty)
             {
-                ErrorMsg = 쌖싣;
+                ErrorMsg = errorMessage;
                 return;
             }
 
-            쌖싣 = string.Empty;
+            errorMessage = string.Empty;
             //8. Validate Additional Quantity
-            Validations.VaildateQtyAdditional(scripCode.ToString(), revealedQty, quantity, orderValidity, ref 쌖싣, ref queueNumber);
-            if (쌖싣 != string.Empty)
+            Validations.VaildateQtyAdditional(scripCode.ToString(), revealedQty, quantity, orderValidity, ref errorMessage, ref queueNumber);
+            if (errorMessage != string.Empty)
             {
-                ErrorMsg = 쌖싣;
+                ErrorMsg = errorMessage;
                 return;
             }
 
 
-            쌖싣 = string.Empty;
+            errorMessage = string.Empty;
             //9. Validate Revelaed Quantity
-            Validations.VaildateRevealQuantity1(scripCode.ToString(), revealedQty, quantity, ref 쌖싣, ref queueNumber);
-            if (쌖싣 != string.Empty)
+            Validations.VaildateRevealQuantity1(scripCode.ToString(), revealedQty, quantity, ref errorMessage, ref queueNumber);
+            if (errorMessage != string.Empty)
             {
-                ErrorMsg = 쌖싣;
+                ErrorMsg = errorMessage;
                 return;
             }
 
             // isSquaredOffOrder is always false here, so the limit price is always validated.
             if (!isSquaredOffOrder)
             {
-                쌖싣 = string.Empty;
+                errorMessage = string.Empty;
                 //10. Validate Price
-                Validations.ValidatePrice1(scripCode.ToString(), limitPrice, ref 쌖싣, ref queueNumber, 'R');
-                if (쌖싣 != string.Empty)
+                Validations.ValidatePrice1(scripCode.ToString(), limitPrice, ref errorMessage, ref queueNumber, 'R');
+                if (errorMessage != string.Empty)
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                     return;
                 }
             }
-            쌖싣 = string.Empty;
+            errorMessage = string.Empty;
             //11. Validate Trigger Price
-            Validations.ValidateTriggerPrice1(scripCode.ToString(), triggerPrice, orderValidity, ref 쌖싣, ref queueNumber, 'R');
-            if (쌖싣 != string.Empty)
+            Validations.ValidateTriggerPrice1(scripCode.ToString(), triggerPrice, orderValidity, ref errorMessage, ref queueNumber, 'R');
+            if (errorMessage != string.Empty)
             {
-                ErrorMsg = 쌖싣;
+                ErrorMsg = errorMessage;
                 return;
             }
 
 
 
-            쌖싣 = string.Empty;
+            errorMessage = string.Empty;
             //12. Validate Client ID
 
             if (ordermodel.IsBOWOrder)
             {
-                Validations.ValidateBOWClientId(pigeonoption, ref 쌖싣, ref queueNumber);
-                if (쌖싣 != string.Empty)
+                Validations.ValidateBOWClientId(pigeonoption, ref errorMessage, ref queueNumber);
+                if (errorMessage != string.Empty)
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                     return;
                 }
             }
             else
             {
-                Validations.ValidateClientID1(pigeonoption, ref 쌖싣, ref queueNumber);
-                if (쌖싣 != string.Empty)
+                Validations.ValidateClientID1(pigeonoption, ref errorMessage, ref queueNumber);
+                if (errorMessage != string.Empty)
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                     return;
                 }
             }
 
-            쌖싣 = string.Empty;
+            errorMessage = string.Empty;
 
             //13. Validate Client Type
 
-            Validations.ValidateClientType1(clientType, pigeonoption, ref 쌖싣, ref queueNumber);
-            if (쌖싣 != string.Empty)
+            Validations.ValidateClientType1(clientType, pigeonoption, ref errorMessage, ref queueNumber);
+            if (errorMessage != string.Empty)
             {
-                ErrorMsg = 쌖싣;
+                ErrorMsg = errorMessage;
                 return;
             }
 
-            쌖싣 = string.Empty;
+            errorMessage = string.Empty;
             //14. Validate ClientID vs Client Type
-            Validations.ValidateClientTypeVsClientIDBusiness(pigeonoption, clientType, ref 쌖싣, ref queueNumber);
-            if (쌖싣 != string.Empty)
+            Validations.ValidateClientTypeVsClientIDBusiness(pigeonoption, clientType, ref errorMessage, ref queueNumber);
+            if (errorMessage != string.Empty)
             {
-                ErrorMsg = 쌖싣;
+                ErrorMsg = errorMessage;
                 return;
             }
-            쌖싣 = string.Empty;
+            errorMessage = string.Empty;
 
             //15. Validate Retention
-            if (segment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.NEquity.ToString()) 쌖싣 = CommonFrontEnd.Common.Enumerations.Order.ScripSegment.NEquity.ToString();
-            Validations.ValidateRetention1(Common.Constants.ExchangeInfo.MCXExchangeId, retType, ref 쌖싣, ref queueNumber, 'N');
-            if (쌖싣 != string.Empty)
+            if (segment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.NEquity.ToString()) errorMessage = CommonFrontEnd.Common.Enumerations.Order.ScripSegment.NEquity.ToString();
+            Validations.ValidateRetention1(Common.Constants.ExchangeInfo.MCXExchangeId, retType, ref errorMessage, ref queueNumber, 'N');
+            if (errorMessage != string.Empty)
             {
-                ErrorMsg = 쌖싣;
+                ErrorMsg = errorMessage;
                 return;
             }
-            쌖싣 = string.Empty;
+            errorMessage = string.Empty;
             if (ordermodel.IsBOWOrder)
             {
                 // The alternate-book order gets a second retention check, with the message
                 // variable primed with StringConstants.ZALVITRONeat as the selector. Any text left in
                 // it afterwards counts as a failure.
-                쌖싣 = StringConstants.ZALVITRONeat;
-                Validations.ValidateRetention1(Common.Constants.ExchangeInfo.MCXExchangeId, retType, ref 쌖싣, ref queueNumber, 'N');
-                if (쌖싣 != string.Empty)
+                errorMessage = StringConstants.ZALVITRONeat;
+                Validations.ValidateRetention1(Common.Constants.ExchangeInfo.MCXExchangeId, retType, ref errorMessage, ref queueNumber, 'N');
+                if (errorMessage != string.Empty)
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                     return;
                 }
             }
-            쌖싣 = string.Empty;
+            errorMessage = string.Empty;
             //16. Validate CPCode/Participant Code
-            bool allowLive = Validations.ValidateCPCode1(scripCode.ToString(), ref clientType, ExchangeInfo.MCXExchangeId, ref cpCode, ref 쌖싣, ref queueNumber, GlobalNames.BrokerHouse);
-            if (쌖싣 != string.Empty)
+            bool allowLive = Validations.ValidateCPCode1(scripCode.ToString(), ref clientType, ExchangeInfo.MCXExchangeId, ref cpCode, ref errorMessage, ref queueNumber, GlobalNames.BrokerHouse);
+            if (errorMessage != string.Empty)
             {
                 // A message that starts with GlobalNames.NSEIBBB is not shown. The returned
                 // allowLive flag alone decides whether the order goes on or stops without a
                 // message.
-                if (쌖싣.StartsWith(GlobalNames.NSEIBBB))
+                if (errorMessage.StartsWith(GlobalNames.NSEIBBB))
                 {
                     if (allowLive)
                     {
@@ -357,28 +357,28 @@ namespace CommonFrontEnd.ViewModel.Order
                 }
                 else
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                     return;
                 }
             }
 
             //17.Validate OrderType on order vs segment
-            쌖싣 = string.Empty;
-            Validations.ValidateOrderType1(orderValidity, ref 쌖싣, ref queueNumber);
-            if (쌖싣 != string.Empty)
+            errorMessage = string.Empty;
+            Validations.ValidateOrderType1(orderValidity, ref errorMessage, ref queueNumber);
+            if (errorMessage != string.Empty)
             {
-                ErrorMsg = 쌖싣;
+                ErrorMsg = errorMessage;
                 return;
             }
 
             // This indexer fails if the scrip code is not a key in the master dictionary. Scrips
             // with a strategy id other than -1 need the extra order-type check.
             if(MasterSharedMemory.objScripMasterDictAll[scripCode].statergyID != -1){
-            쌖싣 = string.Empty;
-            Validations.ValidateOrderTypeforStatergy(ExchangeInfo.MCXExchangeId, ref 쌖싣, ref queueNumber);
-            if (쌖싣 != string.Empty)
+            errorMessage = string.Empty;
+            Validations.ValidateOrderTypeforStatergy(ExchangeInfo.MCXExchangeId, ref errorMessage, ref queueNumber);
+            if (errorMessage != string.Empty)
             {
-                ErrorMsg = 쌖싣;
+                ErrorMsg = errorMessage;
                 return;
             }
             }
@@ -404,20 +404,20 @@ namespace CommonFrontEnd.ViewModel.Order
             }
             ordermodel.IsStopLossOrder = true;
             ordermodel.ScreenId = 6;
-            쌖싣 = string.Empty;
+            errorMessage = string.Empty;
             // ErrorMsg is cleared here, so failures from this point on are shown in dialogs and
             // not on the screen.
             ErrorMsg = string.Empty;
-            Validations.ValidateClientTypeBussinessValidation(Convert.ToString(scripCode), clientType, pigeonoption, ref 쌖싣, ref queueNumber);
-            if (쌖싣 != string.Empty)
+            Validations.ValidateClientTypeBussinessValidation(Convert.ToString(scripCode), clientType, pigeonoption, ref errorMessage, ref queueNumber);
+            if (errorMessage != string.Empty)
             {
                 // A business-rule failure only asks the user when the queue result matches
                 // Delete.tradeExecution. Any other failure code lets the order continue without a
                 // prompt.
                 if (queueNumber == Delete.tradeExecution)
                 {
-                    쌖싣 = 쌖싣 + MessageDisplay.OrderQuestion;
-                    MessageBoxResult resultAns = System.Windows.MessageBox.Show(쌖싣, FrontEndNames.Lantetra, MessageBoxButton.YesNo, MessageBoxImage.Exclamation);
+                    errorMessage = errorMessage + MessageDisplay.OrderQuestion;
+                    MessageBoxResult resultAns = System.Windows.MessageBox.Show(errorMessage, FrontEndNames.Lantetra, MessageBoxButton.YesNo, MessageBoxImage.Exclamation);
                     if (System.Windows.MessageBoxResult.No == resultAns)
                     {
 
@@ -429,11 +429,11 @@ namespace CommonFrontEnd.ViewModel.Order
             // Trader entitlement, ASM/GSM and order-setting limits apply only to regular orders.
             if(ordermodel.IsBOWOrder == false)
             {
-                쌖싣 = string.Empty;
-                bool traderEnitlement =  Validations.TraderEntitlementValidations(ordermodel, ref 쌖싣, Snackbar.OrderAdd);
+                errorMessage = string.Empty;
+                bool traderEnitlement =  Validations.TraderEntitlementValidations(ordermodel, ref errorMessage, Snackbar.OrderAdd);
                 if (traderEnitlement == false)
                 {
-                    ErrorMsg = 쌖싣;
+                    ErrorMsg = errorMessage;
                     return;
                 }
                 bool isSLOrderValid, isSliceingValid;
@@ -453,7 +453,7 @@ namespace CommonFrontEnd.ViewModel.Order
                     }
                 }
 
-                isSLOrderValid = Validations.OrderSettingValidationForQtyAndValue(ordermodel, ref 쌖싣, ref queueNumber);
+                isSLOrderValid = Validations.OrderSettingValidationForQtyAndValue(ordermodel, ref errorMessage, ref queueNumber);
                 if (!isSLOrderValid)
                 {
                     // When the queue number matches GlobalTextNames.QueueNumber, the limit breach
@@ -461,8 +461,8 @@ namespace CommonFrontEnd.ViewModel.Order
                     // dialog.
                     if (queueNumber == GlobalTextNames.QueueNumber)
                     {
-                        쌖싣 = 쌖싣 + MessageDisplay.OrderQuestion;
-                        MessageBoxResult resultAns = System.Windows.MessageBox.Show(쌖싣, Delete.tradeExecution, MessageBoxButton.YesNo, MessageBoxImage.Question);
+                        errorMessage = errorMessage + MessageDisplay.OrderQuestion;
+                        MessageBoxResult resultAns = System.Windows.MessageBox.Show(errorMessage, Delete.tradeExecution, MessageBoxButton.YesNo, MessageBoxImage.Question);
                         if (System.Windows.MessageBoxResult.No == resultAns)
                         {
 
@@ -471,18 +471,18 @@ namespace CommonFrontEnd.ViewModel.Order
                     }
                     else
                     {
-                        System.Windows.MessageBox.Show(쌖싣, FrontEndNames.MessageHeader, MessageBoxButton.OK, MessageBoxImage.Hand);
+                        System.Windows.MessageBox.Show(errorMessage, FrontEndNames.MessageHeader, MessageBoxButton.OK, MessageBoxImage.Hand);
                         return;
                     }
                 }
-                쌖싣 = string.Empty;
-                isSliceingValid = Validations.OrderSettingValidationForShirtClientLimit(ordermodel, ref 쌖싣, ref queueNumber);
+                errorMessage = string.Empty;
+                isSliceingValid = Validations.OrderSettingValidationForShirtClientLimit(ordermodel, ref errorMessage, ref queueNumber);
                 if (!isSliceingValid)
                 {
                     if (queueNumber == GlobalTextNames.QueueNumber)
                     {
-                        쌖싣 = 쌖싣 + MessageDisplay.OrderQuestion;
-                        MessageBoxResult resultAns = System.Windows.MessageBox.Show(쌖싣, Delete.tradeExecution, MessageBoxButton.YesNo, MessageBoxImage.Question);
+                        errorMessage = errorMessage + MessageDisplay.OrderQuestion;
+                        MessageBoxResult resultAns = System.Windows.MessageBox.Show(errorMessage, Delete.tradeExecution, MessageBoxButton.YesNo, MessageBoxImage.Question);
                         if (System.Windows.MessageBoxResult.No == resultAns)
                         {
 
@@ -491,7 +491,7 @@ namespace CommonFrontEnd.ViewModel.Order
                     }
                     else
                     {
-                        System.Windows.MessageBox.Show(쌖싣, FrontEndNames.MessageHeader, MessageBoxButton.OK, MessageBoxImage.Hand);
+                        System.Windows.MessageBox.Show(errorMessage, FrontEndNames.MessageHeader, MessageBoxButton.OK, MessageBoxImage.Hand);
                         return;
                     }
                 }

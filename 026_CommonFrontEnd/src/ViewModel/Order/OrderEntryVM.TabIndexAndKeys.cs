@@ -84,13 +84,13 @@ namespace CommonFrontEnd.ViewModel.Order
 				result = ScripCodeSelected;
 				text = ScripIDSelected?.TrimStart(Array.Empty<char>()).TrimEnd(Array.Empty<char>());
 			}
-			if (쌖쌄.쌇싩.IsFocused)
+			if (orderEntryWindow.쌇싩.IsFocused)
 			{
 				string error = string.Empty;
 				ErrorMsg = string.Empty;
 				// The current text is validated before stepping so an invalid price is reported in
 				// ErrorMsg and never passed to RateKeyFunction.
-				CommonFrontEnd.Common.Validations.ValidatePrice1(Convert.ToString(result), 쌖쌄.쌇싩.Text, ref error, ref 쌖싈, 'R');
+				CommonFrontEnd.Common.Validations.ValidatePrice1(Convert.ToString(result), orderEntryWindow.쌇싩.Text, ref error, ref messageCategory, 'R');
 				if (error != string.Empty)
 				{
 					ErrorMsg = error;
@@ -98,33 +98,33 @@ namespace CommonFrontEnd.ViewModel.Order
 				}
 				if (Convert.ToString(parameter) == b.wn.쌆쌕())
 				{
-					쌖쌄.쌇싩.Text = CommonFrontEnd.Common.CommonFunctions.RateKeyFunction(쌖쌄.쌇싩.Text, result, b.wn.쌆쌕());
+					orderEntryWindow.쌇싩.Text = CommonFrontEnd.Common.CommonFunctions.RateKeyFunction(orderEntryWindow.쌇싩.Text, result, b.wn.쌆쌕());
 				}
 				else if (Convert.ToString(parameter) == b.wn.쌆슨())
 				{
-					쌖쌄.쌇싩.Text = CommonFrontEnd.Common.CommonFunctions.RateKeyFunction(쌖쌄.쌇싩.Text, result, b.wn.쌆슨());
+					orderEntryWindow.쌇싩.Text = CommonFrontEnd.Common.CommonFunctions.RateKeyFunction(orderEntryWindow.쌇싩.Text, result, b.wn.쌆슨());
 				}
 			}
 			// The second box is handled independently of the first, so focus alone decides which
 			// box is stepped.
-			if (!쌖쌄.쌇싗.IsFocused)
+			if (!orderEntryWindow.쌇싗.IsFocused)
 			{
 				return;
 			}
 			string error2 = string.Empty;
 			ErrorMsg = string.Empty;
-			CommonFrontEnd.Common.Validations.ValidatePrice1(Convert.ToString(result), 쌖쌄.쌇싗.Text, ref error2, ref 쌖싈, 'R');
+			CommonFrontEnd.Common.Validations.ValidatePrice1(Convert.ToString(result), orderEntryWindow.쌇싗.Text, ref error2, ref messageCategory, 'R');
 			if (error2 != string.Empty)
 			{
 				ErrorMsg = error2;
 			}
 			else if (Convert.ToString(parameter) == b.wn.쌆쌕())
 			{
-				쌖쌄.쌇싗.Text = CommonFrontEnd.Common.CommonFunctions.RateKeyFunction(쌖쌄.쌇싗.Text, result, b.wn.쌆쌕());
+				orderEntryWindow.쌇싗.Text = CommonFrontEnd.Common.CommonFunctions.RateKeyFunction(orderEntryWindow.쌇싗.Text, result, b.wn.쌆쌕());
 			}
 			else if (Convert.ToString(parameter) == b.wn.쌆슨())
 			{
-				쌖쌄.쌇싗.Text = CommonFrontEnd.Common.CommonFunctions.RateKeyFunction(쌖쌄.쌇싗.Text, result, b.wn.쌆슨());
+				orderEntryWindow.쌇싗.Text = CommonFrontEnd.Common.CommonFunctions.RateKeyFunction(orderEntryWindow.쌇싗.Text, result, b.wn.쌆슨());
 			}
 		}
 
@@ -196,27 +196,27 @@ namespace CommonFrontEnd.ViewModel.Order
 			{
 				if (DefaultFocusControlName == b.wn.싉싾())
 				{
-					쌖쌄?.쌇슳.Focus();
+					orderEntryWindow?.쌇슳.Focus();
 					IsEquityDebtScripIdFocus = true;
 				}
 				else if (DefaultFocusControlName == b.wn.쌋싄())
 				{
 					// The code box is focused only when not already focused, so the call is not
 					// repeated on a box that has focus.
-					if (쌖쌄 != null && !쌖쌄.쌇싕.IsFocused)
+					if (orderEntryWindow != null && !orderEntryWindow.쌇싕.IsFocused)
 					{
-						쌖쌄?.쌇싕.Focus();
+						orderEntryWindow?.쌇싕.Focus();
 					}
 					IsEquityDebtScripCodeFocus = true;
 				}
 				else if (DefaultFocusControlName == b.wn.슯싹())
 				{
-					쌖쌄?.쌝쌘.Focus();
+					orderEntryWindow?.쌝쌘.Focus();
 					IsOrderQtyFocus = true;
 				}
 				else if (DefaultFocusControlName == b.wn.쌢쌞())
 				{
-					쌖쌄?.쌇싗.Focus();
+					orderEntryWindow?.쌇싗.Focus();
 					IsOrderRateFocus = true;
 				}
 			}
@@ -224,22 +224,22 @@ namespace CommonFrontEnd.ViewModel.Order
 			{
 				if (DefaultFocusControlName == b.wn.싉싾())
 				{
-					쌖쌄?.쌇슳.Focus();
+					orderEntryWindow?.쌇슳.Focus();
 					IsEquityDebtScripIdFocus = true;
 				}
 				else if (DefaultFocusControlName == b.wn.쌋싄())
 				{
-					쌖쌄?.쌇싕.Focus();
+					orderEntryWindow?.쌇싕.Focus();
 					IsEquityDebtScripCodeFocus = true;
 				}
 				else if (DefaultFocusControlName == b.wn.슯싹())
 				{
-					쌖쌄?.쌝쌘.Focus();
+					orderEntryWindow?.쌝쌘.Focus();
 					IsOrderQtyFocus = true;
 				}
 				else if (DefaultFocusControlName == b.wn.쌢쌞())
 				{
-					쌖쌄?.쌇싗.Focus();
+					orderEntryWindow?.쌇싗.Focus();
 					IsOrderRateFocus = true;
 				}
 			}
@@ -247,22 +247,22 @@ namespace CommonFrontEnd.ViewModel.Order
 			{
 				if (DefaultFocusControlName == b.wn.싉싾())
 				{
-					쌖쌄?.쌇싱.Focus();
+					orderEntryWindow?.쌇싱.Focus();
 					IsCurDerScripIdFocus = true;
 				}
 				else if (DefaultFocusControlName == b.wn.쌋싄())
 				{
-					쌖쌄?.쌇싳.Focus();
+					orderEntryWindow?.쌇싳.Focus();
 					IsCurDerScripCodeFocus = true;
 				}
 				else if (DefaultFocusControlName == b.wn.슯싹())
 				{
-					쌖쌄?.쌝쌘.Focus();
+					orderEntryWindow?.쌝쌘.Focus();
 					IsOrderQtyFocus = true;
 				}
 				else if (DefaultFocusControlName == b.wn.쌢쌞())
 				{
-					쌖쌄?.쌇싗.Focus();
+					orderEntryWindow?.쌇싗.Focus();
 					IsOrderRateFocus = true;
 				}
 			}
@@ -270,22 +270,22 @@ namespace CommonFrontEnd.ViewModel.Order
 			{
 				if (DefaultFocusControlName == b.wn.싉싾())
 				{
-					쌖쌄?.쌇싱.Focus();
+					orderEntryWindow?.쌇싱.Focus();
 					IsCurDerScripIdFocus = true;
 				}
 				else if (DefaultFocusControlName == b.wn.쌋싄())
 				{
-					쌖쌄?.쌇싳.Focus();
+					orderEntryWindow?.쌇싳.Focus();
 					IsCurDerScripCodeFocus = true;
 				}
 				else if (DefaultFocusControlName == b.wn.슯싹())
 				{
-					쌖쌄?.쌝쌘.Focus();
+					orderEntryWindow?.쌝쌘.Focus();
 					IsOrderQtyFocus = true;
 				}
 				else if (DefaultFocusControlName == b.wn.쌢쌞())
 				{
-					쌖쌄?.쌇싗.Focus();
+					orderEntryWindow?.쌇싗.Focus();
 					IsOrderRateFocus = true;
 				}
 			}
@@ -293,22 +293,22 @@ namespace CommonFrontEnd.ViewModel.Order
 			{
 				if (DefaultFocusControlName == b.wn.싉싾())
 				{
-					쌖쌄?.쌇싱.Focus();
+					orderEntryWindow?.쌇싱.Focus();
 					IsCurDerScripIdFocus = true;
 				}
 				else if (DefaultFocusControlName == b.wn.쌋싄())
 				{
-					쌖쌄?.쌇싳.Focus();
+					orderEntryWindow?.쌇싳.Focus();
 					IsCurDerScripCodeFocus = true;
 				}
 				else if (DefaultFocusControlName == b.wn.슯싹())
 				{
-					쌖쌄?.쌝쌘.Focus();
+					orderEntryWindow?.쌝쌘.Focus();
 					IsOrderQtyFocus = true;
 				}
 				else if (DefaultFocusControlName == b.wn.쌢쌞())
 				{
-					쌖쌄?.쌇싗.Focus();
+					orderEntryWindow?.쌇싗.Focus();
 					IsOrderRateFocus = true;
 				}
 			}
@@ -316,28 +316,28 @@ namespace CommonFrontEnd.ViewModel.Order
 			{
 				if (DefaultFocusControlName == b.wn.싉싾())
 				{
-					쌖쌄?.쌇슳.Focus();
+					orderEntryWindow?.쌇슳.Focus();
 					IsEquityDebtScripIdFocus = true;
 				}
 				else if (DefaultFocusControlName == b.wn.쌋싄())
 				{
-					쌖쌄?.쌇싕.Focus();
+					orderEntryWindow?.쌇싕.Focus();
 					IsEquityDebtScripCodeFocus = true;
 				}
 				else if (DefaultFocusControlName == b.wn.슯싹())
 				{
-					쌖쌄?.쌝쌘.Focus();
+					orderEntryWindow?.쌝쌘.Focus();
 					IsOrderQtyFocus = true;
 				}
 				else if (DefaultFocusControlName == b.wn.쌢쌞())
 				{
-					쌖쌄?.쌇싗.Focus();
+					orderEntryWindow?.쌇싗.Focus();
 					IsOrderRateFocus = true;
 				}
 			}
 			else if (DefaultFocusControlName == b.wn.싉싾())
 			{
-				쌖쌄?.쌇슳.Focus();
+				orderEntryWindow?.쌇슳.Focus();
 				IsEquityDebtScripIdFocus = true;
 			}
 		}

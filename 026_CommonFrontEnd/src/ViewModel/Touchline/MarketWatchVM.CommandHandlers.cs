@@ -105,12 +105,12 @@ namespace CommonFrontEnd.ViewModel.Touchline
         private void OnSaveProfileSelection(object a) => OnClickOfSaveProfileSelection(a);
 
         /// <summary>
-        /// This match is case-sensitive against 실싰, unlike the txtScripID filters, which lower-case
+        /// This match is case-sensitive against typedSearchText, unlike the txtScripID filters, which lower-case
         /// both sides.
         /// </summary>
-        private bool ScripIdStartsWithSearch(MarketWatchModel a) => a.ScriptId0.StartsWith(실싰);
+        private bool ScripIdStartsWithSearch(MarketWatchModel a) => a.ScriptId0.StartsWith(typedSearchText);
 
-        private bool ScripIdStartsWithSearchText(MarketWatchModel a) => a.ScriptId0.StartsWith(실싰);
+        private bool ScripIdStartsWithSearchText(MarketWatchModel a) => a.ScriptId0.StartsWith(typedSearchText);
 
         /// <summary>
         /// Both filters are prefix matches and must hold together. The ID test ignores case, but

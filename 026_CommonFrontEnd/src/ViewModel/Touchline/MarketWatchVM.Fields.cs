@@ -21,8 +21,8 @@ namespace CommonFrontEnd.ViewModel.Touchline
 
         // The state of the key search, the scrip last selected, the scrip column names and the row being inserted.
         private bool 싈쌞;
-        private TimeSpan 실싎;
-        private string 실싰 = string.Empty;
+        private TimeSpan lastSearchKeyTime;
+        private string typedSearchText = string.Empty;
         private static long 싈싪;
         private static readonly List<string> 싈슨 = new List<string>();
         private static bool 실슻;

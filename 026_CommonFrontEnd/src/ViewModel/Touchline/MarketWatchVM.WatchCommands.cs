@@ -524,19 +524,19 @@ namespace CommonFrontEnd.ViewModel.Touchline
                 // keystrokes can be compared; the same packing is stored again at the end of the
                 // method, so both sides of the subtraction use one scale.
                 TimeSpan ts = new TimeSpan(DateTime.Now.Day, DateTime.Now.Hour, DateTime.Now.Minute, DateTime.Now.Second, DateTime.Now.Millisecond);
-                diffDateTime = ts.Subtract(실싎);
+                diffDateTime = ts.Subtract(lastSearchKeyTime);
                 // Only the Seconds and Milliseconds parts of the difference are tested, not the
                 // total, so a key within 500 ms of the last one extends the typed prefix and
                 // anything slower starts a new one. For example, "R" then "E" 300 ms later
                 // searches "RE".
                 if (diffDateTime.Seconds == 0 && diffDateTime.Milliseconds < 500)
                 {
-                    실싰 = 실싰 + data; tempIndex = CurrentIndex;
-                    if (실싰 == "{BKSPCE}") { tempIndex = CurrentIndex; }
+                    typedSearchText = typedSearchText + data; tempIndex = CurrentIndex;
+                    if (typedSearchText == "{BKSPCE}") { tempIndex = CurrentIndex; }
                 }
                 else
                 {
-                    실싰 = data; tempIndex = CurrentIndex;
+                    typedSearchText = data; tempIndex = CurrentIndex;
                 }
 
                 if (ColumnName == "ScripName")
@@ -547,7 +547,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
                     var sublist = SearchTemplist.Skip(tempIndex + 1).ToList();
                     CollectionViewSource source = new CollectionViewSource
                     {
-                        Source = sublist.Where(x => x.LongName.Length >= 실싰.Length && x.LongName.Substring(0, 실싰.Length).ToUpper() == 실싰.ToUpper())
+                        Source = sublist.Where(x => x.LongName.Length >= typedSearchText.Length && x.LongName.Substring(0, typedSearchText.Length).ToUpper() == typedSearchText.ToUpper())
                     };
                     ICollectionView view = source.View;
 
@@ -563,7 +563,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
                         sublist = SearchTemplist.Skip(tempIndex + 1).ToList();
                         source = new CollectionViewSource
                         {
-                            Source = sublist.Where(x => x.LongName.Length >= 실싰.Length && x.LongName.Substring(0, 실싰.Length).ToUpper() == 실싰.ToUpper())
+                            Source = sublist.Where(x => x.LongName.Length >= typedSearchText.Length && x.LongName.Substring(0, typedSearchText.Length).ToUpper() == typedSearchText.ToUpper())
                         };
                         view = source.View;
 
@@ -581,7 +581,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
 
             // The time of this keystroke is always stored, even after an error, so the next call
             // measures its gap from here.
-            실싎 = new TimeSpan(DateTime.Now.Day, DateTime.Now.Hour, DateTime.Now.Minute, DateTime.Now.Second, DateTime.Now.Millisecond);
+            lastSearchKeyTime = new TimeSpan(DateTime.Now.Day, DateTime.Now.Hour, DateTime.Now.Minute, DateTime.Now.Second, DateTime.Now.Millisecond);
             return result;
         }
         public int Locatekeyword(string Symbol, int Index)

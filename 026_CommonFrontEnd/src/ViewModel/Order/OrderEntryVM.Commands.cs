@@ -27,7 +27,7 @@ namespace CommonFrontEnd.ViewModel.Order
         {
             get
             {
-                return _rateKeyCommand ?? (_rateKeyCommand = new CommonFrontEnd.Common.RelayCommand(쌄));
+                return _rateKeyCommand ?? (_rateKeyCommand = new CommonFrontEnd.Common.RelayCommand(ExecuteRateKeyCommand));
             }
         }
 
@@ -36,7 +36,7 @@ namespace CommonFrontEnd.ViewModel.Order
         {
             get
             {
-                return _qtyKeyCommand ?? (_qtyKeyCommand = new CommonFrontEnd.Common.RelayCommand(싴));
+                return _qtyKeyCommand ?? (_qtyKeyCommand = new CommonFrontEnd.Common.RelayCommand(ExecuteQtyKeyCommand));
             }
         }
 
@@ -46,7 +46,7 @@ namespace CommonFrontEnd.ViewModel.Order
         {
             get
             {
-                return _buyKeyCommand ?? (_buyKeyCommand = new CommonFrontEnd.Common.RelayCommand(싦));
+                return _buyKeyCommand ?? (_buyKeyCommand = new CommonFrontEnd.Common.RelayCommand(ExecuteBuyKeyCommand));
             }
         }
 
@@ -56,7 +56,7 @@ namespace CommonFrontEnd.ViewModel.Order
         {
             get
             {
-                return _sellKeyCommand ?? (_sellKeyCommand = new CommonFrontEnd.Common.RelayCommand(싃));
+                return _sellKeyCommand ?? (_sellKeyCommand = new CommonFrontEnd.Common.RelayCommand(ExecuteSellKeyCommand));
             }
         }
 
@@ -66,7 +66,7 @@ namespace CommonFrontEnd.ViewModel.Order
         {
             get
             {
-                return _info ?? (_info = new CommonFrontEnd.Common.RelayCommand(싯));
+                return _info ?? (_info = new CommonFrontEnd.Common.RelayCommand(ExecuteInfo));
             }
         }
 
@@ -76,7 +76,7 @@ namespace CommonFrontEnd.ViewModel.Order
         {
             get
             {
-                return _buyWindow ?? (_buyWindow = new CommonFrontEnd.Common.RelayCommand(싗));
+                return _buyWindow ?? (_buyWindow = new CommonFrontEnd.Common.RelayCommand(ExecuteBuyWindow));
             }
         }
 
@@ -315,7 +315,7 @@ namespace CommonFrontEnd.ViewModel.Order
         {
             get
             {
-                return _limitSubmitButton ?? (_limitSubmitButton = new CommonFrontEnd.Common.RelayCommand(싮));
+                return _limitSubmitButton ?? (_limitSubmitButton = new CommonFrontEnd.Common.RelayCommand(ExecuteLimitSubmitButton));
             }
         }
 
@@ -328,7 +328,7 @@ namespace CommonFrontEnd.ViewModel.Order
         {
             get
             {
-                return _slOcoCheck ?? (_slOcoCheck = new CommonFrontEnd.Common.RelayCommand(쌛));
+                return _slOcoCheck ?? (_slOcoCheck = new CommonFrontEnd.Common.RelayCommand(ExecuteSLOCOCheck));
             }
         }
 
@@ -336,7 +336,7 @@ namespace CommonFrontEnd.ViewModel.Order
         {
             get
             {
-                return _ocoLimitSubmitButton ?? (_ocoLimitSubmitButton = new CommonFrontEnd.Common.RelayCommand(싂));
+                return _ocoLimitSubmitButton ?? (_ocoLimitSubmitButton = new CommonFrontEnd.Common.RelayCommand(ExecuteOCOLimitSubmitButton));
             }
         }
 
@@ -345,7 +345,7 @@ namespace CommonFrontEnd.ViewModel.Order
         {
             get
             {
-                return _slLimitSubmitButton ?? (_slLimitSubmitButton = new CommonFrontEnd.Common.RelayCommand(쌒));
+                return _slLimitSubmitButton ?? (_slLimitSubmitButton = new CommonFrontEnd.Common.RelayCommand(ExecuteSLLimitSubmitButton));
             }
         }
 
@@ -354,7 +354,7 @@ namespace CommonFrontEnd.ViewModel.Order
         {
             get
             {
-                return _slMarketSubmitButton ?? (_slMarketSubmitButton = new CommonFrontEnd.Common.RelayCommand(식));
+                return _slMarketSubmitButton ?? (_slMarketSubmitButton = new CommonFrontEnd.Common.RelayCommand(ExecuteSLMarketSubmitButton));
             }
         }
 
@@ -364,7 +364,7 @@ namespace CommonFrontEnd.ViewModel.Order
         {
             get
             {
-                return _refreshBtnClick ?? (_refreshBtnClick = new CommonFrontEnd.Common.RelayCommand(싣));
+                return _refreshBtnClick ?? (_refreshBtnClick = new CommonFrontEnd.Common.RelayCommand(ExecuteRefreshBtnClick));
             }
         }
 
@@ -374,7 +374,7 @@ namespace CommonFrontEnd.ViewModel.Order
         {
             get
             {
-                return _marketSubmitButton ?? (_marketSubmitButton = new CommonFrontEnd.Common.RelayCommand(싈));
+                return _marketSubmitButton ?? (_marketSubmitButton = new CommonFrontEnd.Common.RelayCommand(ExecuteMarketSubmitButton));
             }
         }
 
@@ -384,7 +384,7 @@ namespace CommonFrontEnd.ViewModel.Order
         {
             get
             {
-                return _blockDealSubmitButton ?? (_blockDealSubmitButton = new CommonFrontEnd.Common.RelayCommand(실));
+                return _blockDealSubmitButton ?? (_blockDealSubmitButton = new CommonFrontEnd.Common.RelayCommand(ExecuteBlockDealSubmitButton));
             }
         }
 
@@ -394,7 +394,7 @@ namespace CommonFrontEnd.ViewModel.Order
         {
             get
             {
-                return _swiftOrderEntry ?? (_swiftOrderEntry = new CommonFrontEnd.Common.RelayCommand(싩));
+                return _swiftOrderEntry ?? (_swiftOrderEntry = new CommonFrontEnd.Common.RelayCommand(ExecuteSwiftOrderEntry));
             }
         }
 
@@ -404,7 +404,7 @@ namespace CommonFrontEnd.ViewModel.Order
         {
             get
             {
-                return _blockDealInfo ?? (_blockDealInfo = new CommonFrontEnd.Common.RelayCommand(싘));
+                return _blockDealInfo ?? (_blockDealInfo = new CommonFrontEnd.Common.RelayCommand(ExecuteBlockDealInfo));
             }
         }
 
@@ -414,7 +414,7 @@ namespace CommonFrontEnd.ViewModel.Order
         {
             get
             {
-                return _scripSegmentSelectionChanged ?? (_scripSegmentSelectionChanged = new CommonFrontEnd.Common.RelayCommand(슺));
+                return _scripSegmentSelectionChanged ?? (_scripSegmentSelectionChanged = new CommonFrontEnd.Common.RelayCommand(ExecuteScripSegmentSelectionChanged));
             }
         }
 
@@ -423,7 +423,7 @@ namespace CommonFrontEnd.ViewModel.Order
         {
             get
             {
-                return _scripCodeSelectionChanged ?? (_scripCodeSelectionChanged = new CommonFrontEnd.Common.RelayCommand(쌁));
+                return _scripCodeSelectionChanged ?? (_scripCodeSelectionChanged = new CommonFrontEnd.Common.RelayCommand(ExecuteScripCodeSelectionChanged));
             }
         }
 
@@ -444,7 +444,7 @@ namespace CommonFrontEnd.ViewModel.Order
         {
             get
             {
-                return _shortClientIDTextChanged ?? (_shortClientIDTextChanged = new CommonFrontEnd.Common.RelayCommand(싊));
+                return _shortClientIDTextChanged ?? (_shortClientIDTextChanged = new CommonFrontEnd.Common.RelayCommand(ExecuteShortClientIDTextChanged));
             }
         }
 
@@ -461,7 +461,7 @@ namespace CommonFrontEnd.ViewModel.Order
         {
             get
             {
-                return _shortClientIDSelectionChange ?? (_shortClientIDSelectionChange = new CommonFrontEnd.Common.RelayCommand(심));
+                return _shortClientIDSelectionChange ?? (_shortClientIDSelectionChange = new CommonFrontEnd.Common.RelayCommand(ExecuteShortClientIDSelectionChange));
             }
         }
 
@@ -470,7 +470,7 @@ namespace CommonFrontEnd.ViewModel.Order
         {
             get
             {
-                return _bowShortClientIDSelectionChange ?? (_bowShortClientIDSelectionChange = new CommonFrontEnd.Common.RelayCommand(싽));
+                return _bowShortClientIDSelectionChange ?? (_bowShortClientIDSelectionChange = new CommonFrontEnd.Common.RelayCommand(ExecuteBOWShortClientIDSelectionChange));
             }
         }
 
@@ -479,7 +479,7 @@ namespace CommonFrontEnd.ViewModel.Order
         {
             get
             {
-                return _shortClientIDEquityCheckCMD ?? (_shortClientIDEquityCheckCMD = new CommonFrontEnd.Common.RelayCommand(슮));
+                return _shortClientIDEquityCheckCMD ?? (_shortClientIDEquityCheckCMD = new CommonFrontEnd.Common.RelayCommand(ExecuteShortClientIDEquityCheckCMD));
             }
         }
 
@@ -488,7 +488,7 @@ namespace CommonFrontEnd.ViewModel.Order
         {
             get
             {
-                return _shortClientIDDebtCheckCMD ?? (_shortClientIDDebtCheckCMD = new CommonFrontEnd.Common.RelayCommand(쌕));
+                return _shortClientIDDebtCheckCMD ?? (_shortClientIDDebtCheckCMD = new CommonFrontEnd.Common.RelayCommand(ExecuteShortClientIDDebtCheckCMD));
             }
         }
 
@@ -497,7 +497,7 @@ namespace CommonFrontEnd.ViewModel.Order
         {
             get
             {
-                return _shortClientIDDERCheckCMD ?? (_shortClientIDDERCheckCMD = new CommonFrontEnd.Common.RelayCommand(슨));
+                return _shortClientIDDERCheckCMD ?? (_shortClientIDDERCheckCMD = new CommonFrontEnd.Common.RelayCommand(ExecuteShortClientIDDERCheckCMD));
             }
         }
 
@@ -506,7 +506,7 @@ namespace CommonFrontEnd.ViewModel.Order
         {
             get
             {
-                return _shortClientIDCURCheckCMD ?? (_shortClientIDCURCheckCMD = new CommonFrontEnd.Common.RelayCommand(쌃));
+                return _shortClientIDCURCheckCMD ?? (_shortClientIDCURCheckCMD = new CommonFrontEnd.Common.RelayCommand(ExecuteShortClientIDCURCheckCMD));
             }
         }
 
@@ -515,7 +515,7 @@ namespace CommonFrontEnd.ViewModel.Order
         {
             get
             {
-                return _shortClientIDCOMCheckCMD ?? (_shortClientIDCOMCheckCMD = new CommonFrontEnd.Common.RelayCommand(쌆));
+                return _shortClientIDCOMCheckCMD ?? (_shortClientIDCOMCheckCMD = new CommonFrontEnd.Common.RelayCommand(ExecuteShortClientIDCOMCheckCMD));
             }
         }
 
@@ -524,7 +524,7 @@ namespace CommonFrontEnd.ViewModel.Order
         {
             get
             {
-                return _shortClientIDEGRCheckCMD ?? (_shortClientIDEGRCheckCMD = new CommonFrontEnd.Common.RelayCommand(싏));
+                return _shortClientIDEGRCheckCMD ?? (_shortClientIDEGRCheckCMD = new CommonFrontEnd.Common.RelayCommand(ExecuteShortClientIDEGRCheckCMD));
             }
         }
 
@@ -533,7 +533,7 @@ namespace CommonFrontEnd.ViewModel.Order
         {
             get
             {
-                return _shortClientIDNseCheckCMD ?? (_shortClientIDNseCheckCMD = new CommonFrontEnd.Common.RelayCommand(싙));
+                return _shortClientIDNseCheckCMD ?? (_shortClientIDNseCheckCMD = new CommonFrontEnd.Common.RelayCommand(ExecuteShortClientIDNseCheckCMD));
             }
         }
 
@@ -570,7 +570,7 @@ namespace CommonFrontEnd.ViewModel.Order
         {
             get
             {
-                return _blockScripGroupsClick ?? (_blockScripGroupsClick = new CommonFrontEnd.Common.RelayCommand(쌞));
+                return _blockScripGroupsClick ?? (_blockScripGroupsClick = new CommonFrontEnd.Common.RelayCommand(ExecuteBlockScripGroupsClick));
             }
         }
 
@@ -622,7 +622,7 @@ namespace CommonFrontEnd.ViewModel.Order
         {
             get
             {
-                return _loadTabIndex ?? (_loadTabIndex = new CommonFrontEnd.Common.RelayCommand(싆));
+                return _loadTabIndex ?? (_loadTabIndex = new CommonFrontEnd.Common.RelayCommand(ExecuteLoadTabIndex));
             }
         }
 
@@ -632,7 +632,7 @@ namespace CommonFrontEnd.ViewModel.Order
         {
             get
             {
-                return _searchButtonClick ?? (_searchButtonClick = new CommonFrontEnd.Common.RelayCommand(싪));
+                return _searchButtonClick ?? (_searchButtonClick = new CommonFrontEnd.Common.RelayCommand(ExecuteSearchButtonClick));
             }
         }
 
@@ -641,7 +641,7 @@ namespace CommonFrontEnd.ViewModel.Order
         {
             get
             {
-                return _btnDervChainClick ?? (_btnDervChainClick = new CommonFrontEnd.Common.RelayCommand(쌗));
+                return _btnDervChainClick ?? (_btnDervChainClick = new CommonFrontEnd.Common.RelayCommand(ExecuteBtnDervChainClick));
             }
         }
 
@@ -651,7 +651,7 @@ namespace CommonFrontEnd.ViewModel.Order
         {
             get
             {
-                return _btnOrderSlicingClick ?? (_btnOrderSlicingClick = new CommonFrontEnd.Common.RelayCommand(싇));
+                return _btnOrderSlicingClick ?? (_btnOrderSlicingClick = new CommonFrontEnd.Common.RelayCommand(ExecuteBtnOrderSlicingClick));
             }
         }
 
@@ -661,7 +661,7 @@ namespace CommonFrontEnd.ViewModel.Order
         {
             get
             {
-                return _btnBondCalcClick ?? (_btnBondCalcClick = new CommonFrontEnd.Common.RelayCommand(슳));
+                return _btnBondCalcClick ?? (_btnBondCalcClick = new CommonFrontEnd.Common.RelayCommand(ExecuteBtnBondCalcClick));
             }
         }
 
@@ -671,7 +671,7 @@ namespace CommonFrontEnd.ViewModel.Order
         {
             get
             {
-                return _orderSlicingCommand ?? (_orderSlicingCommand = new CommonFrontEnd.Common.RelayCommand(싕));
+                return _orderSlicingCommand ?? (_orderSlicingCommand = new CommonFrontEnd.Common.RelayCommand(ExecuteOrderSlicingCommand));
             }
         }
 
@@ -681,17 +681,17 @@ namespace CommonFrontEnd.ViewModel.Order
         {
             get
             {
-                // Binds to the parameterless-object overload of 슥, which only resizes the normal
+                // Binds to the parameterless-object overload of ExecuteApplyDefaultWindowSizeCommand, which only resizes the normal
                 // order window.
-                return _applyDefaultWindowSizeCommand ?? (_applyDefaultWindowSizeCommand = new CommonFrontEnd.Common.RelayCommand(슥));
+                return _applyDefaultWindowSizeCommand ?? (_applyDefaultWindowSizeCommand = new CommonFrontEnd.Common.RelayCommand(ExecuteApplyDefaultWindowSizeCommand));
             }
         }
         public CommonFrontEnd.Common.RelayCommand FastOrderEntryWindowCmd
         {
             get
             {
-                // Switches the terminal to the fast order entry window through 싅.
-                return _fastOrderEntryWindowCmd ?? (_fastOrderEntryWindowCmd = new CommonFrontEnd.Common.RelayCommand(싅));
+                // Switches the terminal to the fast order entry window through ExecuteFastOrderEntryWindowCmd.
+                return _fastOrderEntryWindowCmd ?? (_fastOrderEntryWindowCmd = new CommonFrontEnd.Common.RelayCommand(ExecuteFastOrderEntryWindowCmd));
             }
         }
         /// <summary>
@@ -716,7 +716,7 @@ namespace CommonFrontEnd.ViewModel.Order
         /// Restores the normal order entry window to its fixed default size of 300.816 by 810. It
         /// does nothing if no such window is open.
         /// </summary>
-        private void 슥(object a)
+        private void ExecuteApplyDefaultWindowSizeCommand(object a)
         {
             CommonFrontEnd.View.Order.NormalOrderEntry normalOrderWindow = Application.Current.Windows.OfType<CommonFrontEnd.View.Order.NormalOrderEntry>().FirstOrDefault();
             if (normalOrderWindow != null)
@@ -965,7 +965,7 @@ namespace CommonFrontEnd.ViewModel.Order
                     if (!싱.GETInstance.IsBOWLoggedIN)
                         boolBowNotLogin_PR177 = true;
                 }
-                // 실 runs on every set, whether the value changed or not. The login message is
+                // ExecuteBlockDealSubmitButton runs on every set, whether the value changed or not. The login message is
                 // written after it, so it is the last ErrorMsg this setter writes.
                 PopulateClientIdforBOWchk();
                 if (boolBowNotLogin_PR177)

@@ -23,7 +23,7 @@ namespace CommonFrontEnd.ViewModel.Order
     internal partial class OrderEntryVM : CommonFrontEnd.ViewModel.BaseViewModel
     {
         /// <summary>
-        /// Rebuilds the contract name and code lists for segment A_0 from the ZALVITRO master
+        /// Rebuilds the contract name and code lists for segment parameter from the ZALVITRO master
         /// dictionaries; any exception is logged rather than rethrown, so a failure can leave the
         /// lists cleared or partly filled.
         /// </summary>
@@ -48,7 +48,7 @@ namespace CommonFrontEnd.ViewModel.Order
                     // series type is "All" and are the only rows kept when it is "Complex".
                     Int32 iInst = 5;
 
-                    // The three segment blocks are separate ifs, not else-ifs, but A_0 can equal
+                    // The three segment blocks are separate ifs, not else-ifs, but parameter can equal
                     // at most one segment name, so only one block runs.
                     if (A_0 == Enumerations.Order.ScripSegment.Derivative.ToString())
                     {
@@ -402,84 +402,84 @@ namespace CommonFrontEnd.ViewModel.Order
         /// These one-line methods forward a screen command to the method that does the work.
         /// Several commands route to the same target, and some drop the argument on the way.
         /// </summary>
-        private void 쌄(object A_0) => this.쌢(A_0);
+        private void ExecuteRateKeyCommand(object parameter) => this.쌢(parameter);
 
-        private void 싴(object A_0) => this.싧(A_0);
+        private void ExecuteQtyKeyCommand(object parameter) => this.싧(parameter);
 
-        private void 싦(object A_0) => this.쌋(A_0);
+        private void ExecuteBuyKeyCommand(object parameter) => this.쌋(parameter);
 
-        private void 싃(object A_0) => this.신(A_0);
+        private void ExecuteSellKeyCommand(object parameter) => this.신(parameter);
 
-        private void 싯(object A_0) => MainWindowVM.GetInstance.OpenScripHelpInfoWindow(null);
+        private void ExecuteInfo(object parameter) => MainWindowVM.GetInstance.OpenScripHelpInfoWindow(null);
 
-        private void 싗(object A_0) => this.BuySellBrdcast(A_0);
+        private void ExecuteBuyWindow(object parameter) => this.BuySellBrdcast(parameter);
 
-        private void 싮(object A_0) => this.LimitSubmitButton_Click();
+        private void ExecuteLimitSubmitButton(object parameter) => this.LimitSubmitButton_Click();
 
-        private void 쌛(object A_0) => this.SLOCOChecked();
+        private void ExecuteSLOCOCheck(object parameter) => this.SLOCOChecked();
 
-        private void 싂(object A_0) => this.OCOLimitSubmitButton_Click();
+        private void ExecuteOCOLimitSubmitButton(object parameter) => this.OCOLimitSubmitButton_Click();
 
-        private void 쌒(object A_0) => this.SLLimitSubmitButton_Click();
+        private void ExecuteSLLimitSubmitButton(object parameter) => this.SLLimitSubmitButton_Click();
 
-        private void 식(object A_0) => this.SLMarketSubmitButton_Click();
+        private void ExecuteSLMarketSubmitButton(object parameter) => this.SLMarketSubmitButton_Click();
 
-        private void 싣(object A_0) => this.쌢();
+        private void ExecuteRefreshBtnClick(object parameter) => this.쌢();
 
-        private void 싈(object A_0) => this.MarketSubmitButton_Click();
+        private void ExecuteMarketSubmitButton(object parameter) => this.MarketSubmitButton_Click();
 
-        private void 실(object A_0) => this.BlockDealSubmitButton_Click();
+        private void ExecuteBlockDealSubmitButton(object parameter) => this.BlockDealSubmitButton_Click();
 
-        private void 싩(object A_0) => this.싁(A_0);
+        private void ExecuteSwiftOrderEntry(object parameter) => this.싁(parameter);
 
-        private void 싘(object A_0) => this.싉(A_0);
+        private void ExecuteBlockDealInfo(object parameter) => this.싉(parameter);
 
         /// <summary>
         /// Runs 슻 first and then 싉; swapping the two would change the order of their side effects.
         /// </summary>
-        private void 슺(object A_0)
+        private void ExecuteScripSegmentSelectionChanged(object parameter)
         {
             this.슻();
             this.싉();
         }
 
-        private void 쌁(object A_0) => this.UpdateScripDetails(ScripSelectedCode);
+        private void ExecuteScripCodeSelectionChanged(object parameter) => this.UpdateScripDetails(ScripSelectedCode);
 
-        private void 싊(object A_0) => this.LostFocusClientID();
+        private void ExecuteShortClientIDTextChanged(object parameter) => this.LostFocusClientID();
 
-        private void 심(object A_0) => this.LostFocusClientID();
+        private void ExecuteShortClientIDSelectionChange(object parameter) => this.LostFocusClientID();
 
-        private void 싽(object A_0) => this.OnChangeofClientType();
+        private void ExecuteBOWShortClientIDSelectionChange(object parameter) => this.OnChangeofClientType();
 
-        private void 슮(object A_0) => this.PopulatingShortClientID_SegmentWise(A_0);
+        private void ExecuteShortClientIDEquityCheckCMD(object parameter) => this.PopulatingShortClientID_SegmentWise(parameter);
 
-        private void 쌕(object A_0) => this.PopulatingShortClientID_SegmentWise(A_0);
+        private void ExecuteShortClientIDDebtCheckCMD(object parameter) => this.PopulatingShortClientID_SegmentWise(parameter);
 
-        private void 슨(object A_0) => this.PopulatingShortClientID_SegmentWise(A_0);
+        private void ExecuteShortClientIDDERCheckCMD(object parameter) => this.PopulatingShortClientID_SegmentWise(parameter);
 
-        private void 쌃(object A_0) => this.PopulatingShortClientID_SegmentWise(A_0);
+        private void ExecuteShortClientIDCURCheckCMD(object parameter) => this.PopulatingShortClientID_SegmentWise(parameter);
 
-        private void 쌆(object A_0) => this.PopulatingShortClientID_SegmentWise(A_0);
+        private void ExecuteShortClientIDCOMCheckCMD(object parameter) => this.PopulatingShortClientID_SegmentWise(parameter);
 
-        private void 싏(object A_0) => this.PopulatingShortClientID_SegmentWise(A_0);
+        private void ExecuteShortClientIDEGRCheckCMD(object parameter) => this.PopulatingShortClientID_SegmentWise(parameter);
 
-        private void 싙(object A_0) => this.PopulatingShortClientID_SegmentWise(A_0);
+        private void ExecuteShortClientIDNseCheckCMD(object parameter) => this.PopulatingShortClientID_SegmentWise(parameter);
 
-        private void 쌞(object A_0) => this.쌋();
+        private void ExecuteBlockScripGroupsClick(object parameter) => this.쌋();
 
-        private void 싆(object A_0) => this.UpdateAllTabIndex(A_0);
+        private void ExecuteLoadTabIndex(object parameter) => this.UpdateAllTabIndex(parameter);
 
-        private void 싪(object A_0) => this.searchButtonClick_execute();
+        private void ExecuteSearchButtonClick(object parameter) => this.searchButtonClick_execute();
 
-        private void 쌗(object A_0) => MainWindowVM.GetInstance.MenuOptionChainClick(A_0);
+        private void ExecuteBtnDervChainClick(object parameter) => MainWindowVM.GetInstance.MenuOptionChainClick(parameter);
 
-        private void 싇(object A_0) => MainWindowVM.GetInstance.OrderSlicing();
+        private void ExecuteBtnOrderSlicingClick(object parameter) => MainWindowVM.GetInstance.OrderSlicing();
 
-        private void 슳(object A_0) => this.슭(Convert.ToString(A_0));
+        private void ExecuteBtnBondCalcClick(object parameter) => this.슭(Convert.ToString(parameter));
 
-        private void 싕(object A_0) => this.싟(A_0);
+        private void ExecuteOrderSlicingCommand(object parameter) => this.싟(parameter);
 
-        private void 싅(object A_0) => this.슥();
+        private void ExecuteFastOrderEntryWindowCmd(object parameter) => this.슥();
 
         /// <summary>
         /// The filters below compare the id with the current selected text using ordinal,

@@ -410,7 +410,7 @@ namespace CommonFrontEnd.ViewModel.Order
         /// function handling swift orderentry.
         /// </summary>
         /// <param name="param"></param>
-        private void 싁(object param)
+        private void HandleSwiftOrderEntry(object param)
         {
             if (싱.GETInstance.IsLoggedIN == true)
             {
@@ -499,7 +499,7 @@ namespace CommonFrontEnd.ViewModel.Order
             {
                 // TryParse accepts each chunk of composed text as it arrives. For a single
                 // keystroke that means one digit, or a sign character that still parses.
-                bool isNumeric = 싡(args.Text);
+                bool isNumeric = IsNumber(args.Text);
                 if (isNumeric)
                 {
                     // The digit count starts the timer on the first digit only. Later digits add
@@ -550,7 +550,7 @@ namespace CommonFrontEnd.ViewModel.Order
         /// </summary>
         /// <param name="text"></param>
         /// <returns></returns>
-        public bool 싡(string text)
+        public bool IsNumber(string text)
         {
             int result = 0;
             bool valid = Int32.TryParse(text, out result);
@@ -560,7 +560,7 @@ namespace CommonFrontEnd.ViewModel.Order
         /// This is the timer callback that ends a typing burst. It stops the timer, so the next
         /// first digit starts a new one, and it clears the typed code and the digit count.
         /// </summary>
-        private void 슥(Object source, ElapsedEventArgs e)
+        private void OnTypingTimerElapsed(Object source, ElapsedEventArgs e)
         {
             ((Timer)source).Enabled = false;  //To Disable the timer
             쌖싿 = string.Empty;         //To Reset the scrip code
@@ -569,7 +569,7 @@ namespace CommonFrontEnd.ViewModel.Order
         /// <summary>
         /// Function handling the scripgroup blocking.
         /// </summary>
-        public void 쌋()
+        public void ShowScripGroupBlockMessage()
         {
             CommonFrontEnd.Common.CommonFunctions.MessageForScripGroupBlockUnblock();
         }

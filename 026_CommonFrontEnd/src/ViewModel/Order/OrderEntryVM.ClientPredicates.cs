@@ -211,6 +211,6 @@ namespace CommonFrontEnd.ViewModel.Order
         /// Passes the command parameter through unchanged, including null. Any checking is left to
         /// the callee.
         /// </summary>
-        private void ExecuteCommand(object a) => this.슪(a);
+        private void ExecuteCommand(object a) => this.OnWindowLoaded(a);
     }
 }

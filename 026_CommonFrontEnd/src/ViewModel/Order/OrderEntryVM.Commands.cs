@@ -561,7 +561,7 @@ namespace CommonFrontEnd.ViewModel.Order
             {
                 // The text composition handler passes the typed text to the quantity check so the
                 // message updates as the user types.
-                return _eqFiveLachCalculator ?? (_eqFiveLachCalculator = new CommonFrontEnd.Common.RelayCommand<TextCompositionEventArgs>(e => 슥(e?.Text)));
+                return _eqFiveLachCalculator ?? (_eqFiveLachCalculator = new CommonFrontEnd.Common.RelayCommand<TextCompositionEventArgs>(e => ValidateTypedQuantity(e?.Text)));
             }
         }
 
@@ -580,7 +580,7 @@ namespace CommonFrontEnd.ViewModel.Order
         /// ScripSelectedCode. Derivative, Currency and Commodity use ScripCodeSelected. For any
         /// other or null segment the code stays 0 and "0" is validated.
         /// </summary>
-        private void 슥(string a)
+        private void ValidateTypedQuantity(string a)
         {
             long c = 0;
             // TrimStart and TrimEnd with an empty char array strip whitespace, so " Equity " still
@@ -697,9 +697,9 @@ namespace CommonFrontEnd.ViewModel.Order
         /// <summary>
         /// Makes the fast window both the default and the current order entry window, then reopens
         /// it on the side held in the shared flag. B opens Buy and S opens Sell. Any other flag
-        /// value reopens nothing, but 슶 is still called afterwards.
+        /// value reopens nothing, but HideNormalOrderEntry is still called afterwards.
         /// </summary>
-        public void 슥()
+        public void SwitchToFastOrderEntry()
         {
             // DefaultOrderEntry must be set before CurrentOrderEntry, because the next line copies
             // it.
@@ -710,7 +710,7 @@ namespace CommonFrontEnd.ViewModel.Order
             else if (FastOrderEntryViewModel.GetInstance._buySellFlag == CommonFrontEnd.Common.Enumerations.Order.BuySellFlag.S.ToString())
                 CommonFrontEnd.ViewModel.MainWindowVM.OrderEntrySellWindow_Click(CommonFrontEnd.Common.Enumerations.Order.BuySellTxt.Sell.ToString());
 
-            슶((object)null);
+            HideNormalOrderEntry((object)null);
         }
         /// <summary>
         /// Restores the normal order entry window to its fixed default size of 300.816 by 810. It
@@ -729,7 +729,7 @@ namespace CommonFrontEnd.ViewModel.Order
         /// Opens the order slicing window, or brings it forward if it is already open, and hands it
         /// the scrip, segment and side chosen here.
         /// </summary>
-        private void 싟(object a)
+        private void OpenOrderSlicingWindow(object a)
         {
             CommonFrontEnd.View.Order.OrderSlicingView orderSlicingWindow;
 

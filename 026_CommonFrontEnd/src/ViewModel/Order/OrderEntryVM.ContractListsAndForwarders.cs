@@ -27,7 +27,7 @@ namespace CommonFrontEnd.ViewModel.Order
         /// dictionaries; any exception is logged rather than rethrown, so a failure can leave the
         /// lists cleared or partly filled.
         /// </summary>
-        private void 싴(string A_0)
+        private void RebuildScripLists(string segment)
         {
             try
             {
@@ -35,7 +35,7 @@ namespace CommonFrontEnd.ViewModel.Order
                 // from the old list stays selected when its entry is no longer in the new list.
                 ScripCodeSelected = 0;
                 ScripIDSelected = "";
-                this.싉();
+                this.ClearRequiredFields();
 
                 // Only ZALVITRO fills the lists; for any other exchange the selection is still cleared
                 // above but ScripIDColl and ScripCodeList keep their old contents.
@@ -50,7 +50,7 @@ namespace CommonFrontEnd.ViewModel.Order
 
                     // The three segment blocks are separate ifs, not else-ifs, but parameter can equal
                     // at most one segment name, so only one block runs.
-                    if (A_0 == Enumerations.Order.ScripSegment.Derivative.ToString())
+                    if (segment == Enumerations.Order.ScripSegment.Derivative.ToString())
                     {
                         if (IntrTypeSelected == Enumerations.Order.DervInstrumentType.FutIndex.ToString())
                         {
@@ -187,11 +187,11 @@ namespace CommonFrontEnd.ViewModel.Order
                         }
 
                         // Runs after both lists are complete, so it sees the new names and codes.
-                        this.싿(ScripSelectedSegment);
+                        this.FillExpiryDates(ScripSelectedSegment);
                     }
 
                     // The currency master uses BestHub where the derivative master uses BestHab.
-                    if (A_0 == Enumerations.Order.ScripSegment.Currency.ToString())
+                    if (segment == Enumerations.Order.ScripSegment.Currency.ToString())
                     {
 
                         if (IntrTypeSelected == Enumerations.Order.CurrInstrumentType.Future.ToString())
@@ -298,10 +298,10 @@ namespace CommonFrontEnd.ViewModel.Order
                             }
                         }
 
-                        this.싿(ScripSelectedSegment);
+                        this.FillExpiryDates(ScripSelectedSegment);
                     }
 
-                    if (A_0 == Enumerations.Order.ScripSegment.Commodity.ToString())
+                    if (segment == Enumerations.Order.ScripSegment.Commodity.ToString())
                     {
                         if (IntrTypeSelected == Enumerations.Order.ZALVITROCommodityInstrumentType.Future.ToString())
                         {
@@ -373,7 +373,7 @@ namespace CommonFrontEnd.ViewModel.Order
                             }
                         }
 
-                        this.싿(ScripSelectedSegment);
+                        this.FillExpiryDates(ScripSelectedSegment);
                     }
                 }
             }
@@ -402,13 +402,13 @@ namespace CommonFrontEnd.ViewModel.Order
         /// These one-line methods forward a screen command to the method that does the work.
         /// Several commands route to the same target, and some drop the argument on the way.
         /// </summary>
-        private void ExecuteRateKeyCommand(object parameter) => this.쌢(parameter);
+        private void ExecuteRateKeyCommand(object parameter) => this.StepRate(parameter);
 
-        private void ExecuteQtyKeyCommand(object parameter) => this.싧(parameter);
+        private void ExecuteQtyKeyCommand(object parameter) => this.StepQuantity(parameter);
 
-        private void ExecuteBuyKeyCommand(object parameter) => this.쌋(parameter);
+        private void ExecuteBuyKeyCommand(object parameter) => this.HandleBuyKey(parameter);
 
-        private void ExecuteSellKeyCommand(object parameter) => this.신(parameter);
+        private void ExecuteSellKeyCommand(object parameter) => this.HandleSellKey(parameter);
 
         private void ExecuteInfo(object parameter) => MainWindowVM.GetInstance.OpenScripHelpInfoWindow(null);
 
@@ -430,17 +430,17 @@ namespace CommonFrontEnd.ViewModel.Order
 
         private void ExecuteBlockDealSubmitButton(object parameter) => this.BlockDealSubmitButton_Click();
 
-        private void ExecuteSwiftOrderEntry(object parameter) => this.싁(parameter);
+        private void ExecuteSwiftOrderEntry(object parameter) => this.HandleSwiftOrderEntry(parameter);
 
-        private void ExecuteBlockDealInfo(object parameter) => this.싉(parameter);
+        private void ExecuteBlockDealInfo(object parameter) => this.OpenBlockDealInfo(parameter);
 
         /// <summary>
-        /// Runs 슻 first and then 싉; swapping the two would change the order of their side effects.
+        /// Runs ApplyDefaultFocus first and then ClearRequiredFields; swapping the two would change the order of their side effects.
         /// </summary>
         private void ExecuteScripSegmentSelectionChanged(object parameter)
         {
-            this.슻();
-            this.싉();
+            this.ApplyDefaultFocus();
+            this.ClearRequiredFields();
         }
 
         private void ExecuteScripCodeSelectionChanged(object parameter) => this.UpdateScripDetails(ScripSelectedCode);
@@ -465,7 +465,7 @@ namespace CommonFrontEnd.ViewModel.Order
 
         private void ExecuteShortClientIDNseCheckCMD(object parameter) => this.PopulatingShortClientID_SegmentWise(parameter);
 
-        private void ExecuteBlockScripGroupsClick(object parameter) => this.쌋();
+        private void ExecuteBlockScripGroupsClick(object parameter) => this.ShowScripGroupBlockMessage();
 
         private void ExecuteLoadTabIndex(object parameter) => this.UpdateAllTabIndex(parameter);
 
@@ -475,11 +475,11 @@ namespace CommonFrontEnd.ViewModel.Order
 
         private void ExecuteBtnOrderSlicingClick(object parameter) => MainWindowVM.GetInstance.OrderSlicing();
 
-        private void ExecuteBtnBondCalcClick(object parameter) => this.슭(Convert.ToString(parameter));
+        private void ExecuteBtnBondCalcClick(object parameter) => this.ResolveSelectedContract(Convert.ToString(parameter));
 
-        private void ExecuteOrderSlicingCommand(object parameter) => this.싟(parameter);
+        private void ExecuteOrderSlicingCommand(object parameter) => this.OpenOrderSlicingWindow(parameter);
 
-        private void ExecuteFastOrderEntryWindowCmd(object parameter) => this.슥();
+        private void ExecuteFastOrderEntryWindowCmd(object parameter) => this.SwitchToFastOrderEntry();
 
         /// <summary>
         /// The filters below compare the id with the current selected text using ordinal,
@@ -498,9 +498,9 @@ namespace CommonFrontEnd.ViewModel.Order
 
         private bool getClientfromRMS_clientcode(MasterSharedMemory.ClientMaster objClient) { return objClient.ShortClientId == ShortClientSelectedText; }
 
-        private void FillMarketType(string A_0)
+        private void FillMarketType(string marketType)
         {
-            MktPT = A_0;
+            MktPT = marketType;
         }
 
         /// <summary>

@@ -14,7 +14,7 @@ namespace CommonFrontEnd.ViewModel.Order
         /// copies its scrip code, scrip ID and name into the view model. If nothing matches, the
         /// selected scrip fields keep their previous values.
         /// </summary>
-        private void 슭(string segment)
+        private void ResolveSelectedContract(string segment)
         {
             try
             {

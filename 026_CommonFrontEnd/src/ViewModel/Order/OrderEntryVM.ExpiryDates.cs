@@ -18,7 +18,7 @@ namespace CommonFrontEnd.ViewModel.Order
         /// field as it was. If a matches none of the three segment names, nothing is touched
         /// either.
         /// </summary>
-        private void 싿(string a)
+        private void FillExpiryDates(string a)
         {
             try
             {

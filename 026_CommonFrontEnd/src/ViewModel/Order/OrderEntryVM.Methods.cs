@@ -27,7 +27,7 @@ namespace CommonFrontEnd.ViewModel.Order
         public OrderEntryVM()
         {
             TimerCombo.Elapsed += TimerCombo_Elapsed;
-            쌖시.Elapsed += 슥;
+            쌖시.Elapsed += OnTypingTimerElapsed;
             Clienttypelst = new ObservableCollection<string>();
             RetType = Enum.GetNames(typeof(Enumerations.Order.RetType)).ToList();
             ScripCodeList = new ObservableCollection<long>();
@@ -320,8 +320,6 @@ namespace CommonFrontEnd.ViewModel.Order
             ErrorMsg = string.Empty;
         }
 
-        private void 싉() => ClearRequiredFields();
-
         private void ResetTextBoxes() => ClearRequiredFields();
 
         private void ResetFieldsAndRevQty()
@@ -571,7 +569,7 @@ namespace CommonFrontEnd.ViewModel.Order
         }
 
         /// <summary>Hides the normal window once the fast window has taken its place.</summary>
-        private static void 슶(object state)
+        private static void HideNormalOrderEntry(object state)
         {
             Application.Current?.Windows.OfType<NormalOrderEntry>().FirstOrDefault()?.Hide();
         }

@@ -449,10 +449,10 @@ namespace CommonFrontEnd.ViewModel.Order
 
             internal void 슥(object state)
             {
-                // Forwards the posted state object to OrderEntryVM.슶 unchanged. The static method on the
+                // Forwards the posted state object to OrderEntryVM.HideNormalOrderEntry unchanged. The static method on the
                 // outer class does the work, and this instance method only gives it a
                 // SendOrPostCallback-compatible target.
-                OrderEntryVM.슶(state);
+                OrderEntryVM.HideNormalOrderEntry(state);
             }
 
             internal bool 슥(KeyValuePair<long, BowClientProfilingModel> entry)

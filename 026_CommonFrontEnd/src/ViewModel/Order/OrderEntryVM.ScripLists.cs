@@ -231,7 +231,7 @@ namespace CommonFrontEnd.ViewModel.Order
         public RelayCommand Window_Loaded
         {
             // Lazily creates the command once and caches it in the backing field.
-            get { return _window_Loaded ?? (_window_Loaded = new RelayCommand(this.슪)); }
+            get { return _window_Loaded ?? (_window_Loaded = new RelayCommand(this.OnWindowLoaded)); }
         }
 
         /// <summary>
@@ -239,7 +239,7 @@ namespace CommonFrontEnd.ViewModel.Order
         /// upper case so typed symbols match the keys in the master map. The cast assumes the
         /// command parameter is a NormalOrderEntry, and a null window throws on the first access.
         /// </summary>
-        private void 슪(object a)
+        private void OnWindowLoaded(object a)
         {
             NormalOrderEntry window = a as NormalOrderEntry;
 
@@ -252,28 +252,28 @@ namespace CommonFrontEnd.ViewModel.Order
             if (scripTextBox != null)
             {
                 scripTextBox.CharacterCasing = CharacterCasing.Upper;
-                scripTextBox.LostKeyboardFocus += 슥;
+                scripTextBox.LostKeyboardFocus += ScripTextBox_LostKeyboardFocus;
             }
 
             scripTextBox = (TextBox)window.Cmb_Expiry.Template.FindName("Txt_Search", window.Cmb_Expiry);
             if (scripTextBox != null)
             {
                 scripTextBox.CharacterCasing = CharacterCasing.Upper;
-                scripTextBox.LostKeyboardFocus += 슥;
+                scripTextBox.LostKeyboardFocus += ScripTextBox_LostKeyboardFocus;
             }
 
             scripTextBox = (TextBox)window.Cmb_StrikePrice.Template.FindName("Txt_Search", window.Cmb_StrikePrice);
             if (scripTextBox != null)
             {
                 scripTextBox.CharacterCasing = CharacterCasing.Upper;
-                scripTextBox.LostKeyboardFocus += 슥;
+                scripTextBox.LostKeyboardFocus += ScripTextBox_LostKeyboardFocus;
             }
 
             scripTextBox = (TextBox)window.Cmb_OptionType.Template.FindName("Txt_Search", window.Cmb_OptionType);
             if (scripTextBox != null)
             {
                 scripTextBox.CharacterCasing = CharacterCasing.Upper;
-                scripTextBox.LostKeyboardFocus += 슥;
+                scripTextBox.LostKeyboardFocus += ScripTextBox_LostKeyboardFocus;
             }
         }
 
@@ -288,7 +288,7 @@ namespace CommonFrontEnd.ViewModel.Order
         /// templated parent's name, so renaming those XAML elements silently turns this handler
         /// into a no-op.
         /// </summary>
-        public void 슥(object a, System.Windows.RoutedEventArgs e)
+        public void ScripTextBox_LostKeyboardFocus(object a, System.Windows.RoutedEventArgs e)
         {
             TextBox selected = (TextBox)a;
             string scrip;
@@ -437,9 +437,9 @@ namespace CommonFrontEnd.ViewModel.Order
             {
                 _weeklySeriesChk = value;
                 NotifyPropertyChanged(nameof(WeeklySeriesChk));
-                // Toggling weekly series rebuilds the segment-dependent data through 싴 for the
+                // Toggling weekly series rebuilds the segment-dependent data through RebuildScripLists for the
                 // current segment.
-                this.싴(ScripSelectedSegment);
+                this.RebuildScripLists(ScripSelectedSegment);
             }
         }
         public BindingList<string> SeriesTypeLst
@@ -459,9 +459,9 @@ namespace CommonFrontEnd.ViewModel.Order
             {
                 _selectedSeriesType = value;
                 NotifyPropertyChanged(nameof(SelectedSeriesType));
-                // Changing the series type also triggers a rebuild through 싴, so the setter is not
+                // Changing the series type also triggers a rebuild through RebuildScripLists, so the setter is not
                 // a plain store.
-                this.싴(ScripSelectedSegment);
+                this.RebuildScripLists(ScripSelectedSegment);
             }
         }
 

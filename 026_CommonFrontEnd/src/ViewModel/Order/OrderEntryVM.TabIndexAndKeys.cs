@@ -16,7 +16,7 @@ namespace CommonFrontEnd.ViewModel.Order
 		/// Switches the entry screen between sell and buy from a key parameter; either of two
 		/// values selects each side, and null or any other value changes nothing.
 		/// </summary>
-		private void 신(object parameter)
+		private void HandleSellKey(object parameter)
 		{
 			if (parameter != null)
 			{
@@ -42,7 +42,7 @@ namespace CommonFrontEnd.ViewModel.Order
 		/// Same mapping as the method above; only the order of clearing and setting the two focus
 		/// flags differs on the sell branch.
 		/// </summary>
-		private void 쌋(object parameter)
+		private void HandleBuyKey(object parameter)
 		{
 			if (parameter != null)
 			{
@@ -68,7 +68,7 @@ namespace CommonFrontEnd.ViewModel.Order
 		/// Steps the price in whichever of the two rate boxes has keyboard focus, using the tick
 		/// rules of the selected scrip code.
 		/// </summary>
-		private void 쌢(object parameter)
+		private void StepRate(object parameter)
 		{
 			long result = 0L;
 			string text = b.wn.슱();
@@ -132,7 +132,7 @@ namespace CommonFrontEnd.ViewModel.Order
 		/// Steps the order quantity by one market lot of the selected scrip, up or down depending
 		/// on the parameter, and writes it back to qty as text.
 		/// </summary>
-		private void 싧(object parameter)
+		private void StepQuantity(object parameter)
 		{
 			long result = 0L;
 			string text = b.wn.슱();
@@ -177,7 +177,7 @@ namespace CommonFrontEnd.ViewModel.Order
 		/// Applies the configured default-focus field to the control set of the current segment; a
 		/// non-null parameter makes this a no-op.
 		/// </summary>
-		public void 슻(object parameter = null)
+		public void ApplyDefaultFocus(object parameter = null)
 		{
 			if (parameter != null)
 			{
@@ -346,7 +346,7 @@ namespace CommonFrontEnd.ViewModel.Order
 		/// Opens the block-deal information window, reusing an open instance so only one exists at
 		/// a time.
 		/// </summary>
-		public void 싉(object parameter)
+		public void OpenBlockDealInfo(object parameter)
 		{
 			BlockDealInfo blockDealInfo = Application.Current.Windows.OfType<BlockDealInfo>().FirstOrDefault();
 			NormalOrderEntry left = Application.Current.Windows.OfType<NormalOrderEntry>().FirstOrDefault();

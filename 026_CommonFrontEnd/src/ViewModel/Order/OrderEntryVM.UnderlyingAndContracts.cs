@@ -24,7 +24,7 @@ namespace CommonFrontEnd.ViewModel.Order
         {
             try
             {
-                싉();
+                ClearRequiredFields();
                 if (Selected_EXCH == Order.Exchanges.ZALVITRO.ToString()) //ZALVITRO
                 {
                     string instrumentType = string.Empty;

@@ -313,7 +313,7 @@ namespace CommonFrontEnd.ViewModel.Order
                                     // The lookup by id runs only for a non-empty id, after the
                                     // clearing above, so its results are not wiped by it.
                                     if(!string.IsNullOrEmpty(ShortClientSelectedText))
-                                    슻(ShortClientSelectedText);
+                                    ApplyDefaultFocus(ShortClientSelectedText);
                                 }
                             }
                         }

@@ -227,13 +227,13 @@ public sealed partial class MainWindowVM : BaseViewModel, INotifyPropertyChanged
             if (싥슸 >= 0)
             {
                 if (mwindow != null)
-                    싥싥.Send(o => { mwindow.SENSEXTB.Foreground = UIInterations.GetWhiteForGroundColor; }, null);
+                    synchronizationContext.Send(o => { mwindow.SENSEXTB.Foreground = UIInterations.GetWhiteForGroundColor; }, null);
                 ChangeInValueTxtBlock = string.Format(UIInterations.GetCommonText, 싥슸);
             }
             else
             {
                 if (mwindow != null)
-                    싥싥.Send(o => { mwindow.SENSEXTB.Foreground = UIInterations.GetRedFontColor; }, null);
+                    synchronizationContext.Send(o => { mwindow.SENSEXTB.Foreground = UIInterations.GetRedFontColor; }, null);
                 싥슸 *= -1;
                 ChangeInValueTxtBlock = string.Format(UIInterations.GetCommonText, 싥슸);
             }
@@ -242,13 +242,13 @@ public sealed partial class MainWindowVM : BaseViewModel, INotifyPropertyChanged
                 if (싥쌟 >= 0)
                 {
                     if (mwindow != null)
-                        싥싥.Send(o => { mwindow.SENSEXINDICATIVECLOSETB.Foreground = UIInterations.GetWhiteForGroundColor; }, null);
+                        synchronizationContext.Send(o => { mwindow.SENSEXINDICATIVECLOSETB.Foreground = UIInterations.GetWhiteForGroundColor; }, null);
                     ChangeInValueTxtBlock1 = string.Format(UIInterations.GetCommonText, 싥쌟);
                 }
                 else
                 {
                     if (mwindow != null)
-                        싥싥.Send(o => { mwindow.SENSEXINDICATIVECLOSETB.Foreground = UIInterations.GetRedFontColor; }, null);
+                        synchronizationContext.Send(o => { mwindow.SENSEXINDICATIVECLOSETB.Foreground = UIInterations.GetRedFontColor; }, null);
                     싥쌟 *= -1;
                     ChangeInValueTxtBlock1 = string.Format(UIInterations.GetCommonText, 싥쌟);
                 }
@@ -258,7 +258,7 @@ public sealed partial class MainWindowVM : BaseViewModel, INotifyPropertyChanged
                 // With no indicative close, the close-change field is made transparent instead of
                 // showing a stale colour.
                 if (mwindow != null)
-                    싥싥.Send(o => { mwindow.SENSEXINDICATIVECLOSETB.Foreground = UIInterations.GetTrastarentForGroundColor; }, null);
+                    synchronizationContext.Send(o => { mwindow.SENSEXINDICATIVECLOSETB.Foreground = UIInterations.GetTrastarentForGroundColor; }, null);
             }
         }
         else if (obj.IndexCode == RoleInformationDetails.GETInstance.BankexTokenNo)
@@ -311,14 +311,14 @@ public sealed partial class MainWindowVM : BaseViewModel, INotifyPropertyChanged
                 if (싥싌 >= 0)
                 {
                     if (mwindow != null)
-                        싥싥.Send(o => { mwindow.BANKEXINDICATIVECLOSETB.Foreground = UIInterations.GetWhiteForGroundColor; }, null);
+                        synchronizationContext.Send(o => { mwindow.BANKEXINDICATIVECLOSETB.Foreground = UIInterations.GetWhiteForGroundColor; }, null);
                     ChangeInValueTxtBlock2 = string.Format(UIInterations.GetCommonText, 싥싌);
                 }
                 else
                 {
 
                     if (mwindow != null)
-                        싥싥.Send(o => { mwindow.BANKEXINDICATIVECLOSETB.Foreground = UIInterations.GetRedFontColor; }, null);
+                        synchronizationContext.Send(o => { mwindow.BANKEXINDICATIVECLOSETB.Foreground = UIInterations.GetRedFontColor; }, null);
                     싥싌 *= -1;
                     ChangeInValueTxtBlock2 = string.Format(UIInterations.GetCommonText, 싥싌);
                 }
@@ -326,7 +326,7 @@ public sealed partial class MainWindowVM : BaseViewModel, INotifyPropertyChanged
             else
             {
                 if (mwindow != null)
-                    싥싥.Send(o => { mwindow.BANKEXINDICATIVECLOSETB.Foreground = UIInterations.GetTrastarentForGroundColor; }, null);
+                    synchronizationContext.Send(o => { mwindow.BANKEXINDICATIVECLOSETB.Foreground = UIInterations.GetTrastarentForGroundColor; }, null);
             }
         }
     }

@@ -177,7 +177,7 @@ namespace CommonFrontEnd.ViewModel
                         string traderId = Convert.ToString(SettingsManager.GETInstance.TraderId);
                         if ((SettingsManager.GETInstance.Role?.ToLower() == Enumerations.Role.Trader.ToString().ToLower()) && (traderId.Length > 3))
                         {
-                            싥싥.Send(state =>
+                            synchronizationContext.Send(state =>
                             {
                                 System.Globalization.TextInfo textInfo = new System.Globalization.CultureInfo("en-US", false).TextInfo;
                                 string localIp;
@@ -210,7 +210,7 @@ namespace CommonFrontEnd.ViewModel
                             {
                                 if ((SettingsManager.GETInstance.Role?.ToLower() == Enumerations.Role.Trader.ToString().ToLower()))
                                 {
-                                    싥싥.Send(state =>
+                                    synchronizationContext.Send(state =>
                                     {
                                         System.Globalization.TextInfo textInfo = new System.Globalization.CultureInfo("en-US", false).TextInfo;
 
@@ -251,7 +251,7 @@ namespace CommonFrontEnd.ViewModel
                     // here. No segment flags, windows or broadcast are set up for this reply.
                     if (obj.ReplyCode == 4321 && SettingsManager.LeasedLineORInternet == UI.LeasedLine)
                     {
-                        싥싥.Send(state =>
+                        synchronizationContext.Send(state =>
                         {
                             System.Globalization.TextInfo textInfo = new System.Globalization.CultureInfo("en-US", false).TextInfo;
 
@@ -282,7 +282,7 @@ namespace CommonFrontEnd.ViewModel
                 //if any failure count while logging for lease connection
                 if (obj.ReplyCode != 1 && SettingsManager.LeasedLineORInternet == UI.LeasedLine && (obj.FailureCount == 1))
                 {
-                    싥싥.Send(state =>
+                    synchronizationContext.Send(state =>
                     {
                         System.Globalization.TextInfo textInfo = new System.Globalization.CultureInfo("en-US", false).TextInfo;
 

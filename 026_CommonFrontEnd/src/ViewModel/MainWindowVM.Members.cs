@@ -65,7 +65,6 @@ namespace CommonFrontEnd.ViewModel
         public string NextBulletinPoint { get => SIngletonClass.GETInstance.NextBulletinPoint; set => SIngletonClass.GETInstance.NextBulletinPoint = value; }
 
         /// <summary>The UI thread's context (synchronizationContext) under the names the main window's parts use.</summary>
-        private static SynchronizationContext 싥싥 => synchronizationContext;
         public static SynchronizationContext ProcessScripDataSyncCtx => synchronizationContext;
 
         /// <summary>The key the saved passwords are shifted by (the same key the other password reads use).</summary>

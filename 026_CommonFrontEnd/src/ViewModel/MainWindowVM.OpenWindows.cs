@@ -254,7 +254,7 @@ namespace CommonFrontEnd.ViewModel
                         // the next line executes.
                         bool isOTPBlockWindowalreadyOpen = false;
 
-                        싥싥.Send(new SendOrPostCallback((_) => {
+                        synchronizationContext.Send(new SendOrPostCallback((_) => {
                             OTPUnblock _OTPUnblockWindow = Application.Current.Windows.OfType<OTPUnblock>().FirstOrDefault();
 
                             if (_OTPUnblockWindow != null)
@@ -267,19 +267,19 @@ namespace CommonFrontEnd.ViewModel
                         {
                             // Each step looks the window up again inside its own callback instead
                             // of sharing one reference across callbacks.
-                            싥싥.Send(new SendOrPostCallback((_) => {
+                            synchronizationContext.Send(new SendOrPostCallback((_) => {
                                 OTPUnblock _OTPUnblockWindow = Application.Current.Windows.OfType<OTPUnblock>().FirstOrDefault();
                                 _OTPUnblockWindow.Owner = Application.Current.MainWindow;
                                 _OTPUnblockWindow.Focus();
                                 _OTPUnblockWindow.Show();
                             }), null);
-                            싥싥.Send(new SendOrPostCallback((_) => {
+                            synchronizationContext.Send(new SendOrPostCallback((_) => {
                                 OTPUnblock _OTPUnblockWindow = Application.Current.Windows.OfType<OTPUnblock>().FirstOrDefault();
                                 // Restores a minimised window before activating it, so Activate
                                 // brings back a visible window.
                                 _OTPUnblockWindow.WindowState = WindowState.Normal;
                             }), null);
-                            싥싥.Send(new SendOrPostCallback((_) => {
+                            synchronizationContext.Send(new SendOrPostCallback((_) => {
                                 OTPUnblock _OTPUnblockWindow = Application.Current.Windows.OfType<OTPUnblock>().FirstOrDefault();
                                 _OTPUnblockWindow.Activate();
                             }), null);
@@ -290,19 +290,19 @@ namespace CommonFrontEnd.ViewModel
                             // captured local. Every later callback uses that stored instance, so
                             // these calls must stay in this order.
                             OTPUnblock _OTPUnblockWindow = null;
-                            싥싥.Send(new SendOrPostCallback((_) => {
+                            synchronizationContext.Send(new SendOrPostCallback((_) => {
                                 _OTPUnblockWindow = new OTPUnblock();
                             }), null);
-                            싥싥.Send(new SendOrPostCallback((_) => {
+                            synchronizationContext.Send(new SendOrPostCallback((_) => {
                                 _OTPUnblockWindow.Owner = Application.Current.MainWindow;
                             }), null);
-                            싥싥.Send(new SendOrPostCallback((_) => {
+                            synchronizationContext.Send(new SendOrPostCallback((_) => {
                                 _OTPUnblockWindow.Activate();
                             }), null);
-                            싥싥.Send(new SendOrPostCallback((_) => {
+                            synchronizationContext.Send(new SendOrPostCallback((_) => {
                                 _OTPUnblockWindow.Show();
                             }), null);
-                            싥싥.Send(new SendOrPostCallback((_) => {
+                            synchronizationContext.Send(new SendOrPostCallback((_) => {
                                 _OTPUnblockWindow.AddInWindowsDict();
                             }), null);
                         }

@@ -306,7 +306,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                 stream.Write("Instruction Status,Instruction ID,Buy Or Sell,ScripId,Quantity,Price,Pending Quantity,Traded Quantity,Deleted Quantity,Account,LastUpdated,Remarks,Internal Remarks,ScripCode,Price Condition,Condition Price,Created By,TradeAvgPrice,On Behalf Dealer,CreatedTraderDisplay,UpdatedMemberBy,UpdatedTraderBy,FundManagerName,ISIN,Value");
                 stream.Write(stream.NewLine);
 
-                foreach (ParentInstructionModel item in 슩슼)
+                foreach (ParentInstructionModel item in ParentInstructionList)
                 {
                     // Values are joined with bare commas and are not quoted. A value that itself
                     // contains a comma therefore spans more than one column.

@@ -33,9 +33,6 @@ namespace CommonFrontEnd.ViewModel.Institution
         private string InstType;
         private string str_scripType;
 
-        // The export of all parent instructions reads the grid's list.
-        private ObservableCollection<ParentInstructionModel> 슩슼 => ParentInstructionList;
-
         // One line of a batch file, queued in BatchOrderQueue.
         private string[] 슩쌎;
 

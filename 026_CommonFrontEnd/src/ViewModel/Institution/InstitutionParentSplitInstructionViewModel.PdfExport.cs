@@ -120,7 +120,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                     // HalfDayFolder carries the report-specific label passed to ExportToPDf for
                     // this instruction type.
                     HalfDayFolder = CommonExport.CONST_PDF_PARENT_INSTRUCTION1;
-                    foreach (ParentInstructionModel model in 슩슼)
+                    foreach (ParentInstructionModel model in ParentInstructionList)
                     {
                         for (int i = 0; i < Column_list_pdf_Header_split.Count; i++)
                         {

@@ -309,17 +309,17 @@ namespace CommonFrontEnd.ViewModel.Touchline
 
         public void PopulateScripInsertControl() // Touchline Window Script insert rename
         {
-            실싿.Title = "Script Insert";
-            실싿.Content = new ScripInsertUC();
-            실싿.Height = 78;
-            실싿.Width = 780;
-            실싿.ResizeMode = ResizeMode.NoResize;
-            실싿.WindowStyle = WindowStyle.None;
-            실싿.AllowsTransparency = false;
-            실싿.BorderThickness = new Thickness(1);
-            실싿.BorderBrush = Brushes.Black;
-            실싿.WindowStartupLocation = WindowStartupLocation.CenterScreen;
-            실싿.ShowInTaskbar = false;
+            scripInsertWindow.Title = "Script Insert";
+            scripInsertWindow.Content = new ScripInsertUC();
+            scripInsertWindow.Height = 78;
+            scripInsertWindow.Width = 780;
+            scripInsertWindow.ResizeMode = ResizeMode.NoResize;
+            scripInsertWindow.WindowStyle = WindowStyle.None;
+            scripInsertWindow.AllowsTransparency = false;
+            scripInsertWindow.BorderThickness = new Thickness(1);
+            scripInsertWindow.BorderBrush = Brushes.Black;
+            scripInsertWindow.WindowStartupLocation = WindowStartupLocation.CenterScreen;
+            scripInsertWindow.ShowInTaskbar = false;
             ScripInsertUC_VM.OnScripAddTouchLine += new Action<long>(AddingNewScripHomepage);
         }
 
@@ -342,9 +342,9 @@ namespace CommonFrontEnd.ViewModel.Touchline
                     MarketWatchModel model = new MarketWatchModel();
                     model.Index = ObjTouchlineDataCollection.Count;
                     this.슥(model, ConstantStrings.DefaultString);
-                    if (실싿 != null && 실싿.IsActive)
+                    if (scripInsertWindow != null && scripInsertWindow.IsActive)
                     {
-                        실싿.Hide();
+                        scripInsertWindow.Hide();
                         ScripInsertUC_VM.TouchLineInsert = false;
                     }
 
@@ -443,9 +443,9 @@ namespace CommonFrontEnd.ViewModel.Touchline
 
                 System.Windows.MessageBox.Show(ConstantStrings.ScripPropertiesReformed, ConstantStrings.ScriptInsert, MessageBoxButton.OK, MessageBoxImage.None);
                 isWatchChanged = true;
-                if (실싿 != null && 실싿.IsActive)
+                if (scripInsertWindow != null && scripInsertWindow.IsActive)
                 {
-                    실싿.Hide();
+                    scripInsertWindow.Hide();
                     ScripInsertUC_VM.TouchLineInsert = false;
                 }
                 SearchTemplist = ObjTouchlineDataCollection.Cast<MarketWatchModel>().ToList();
@@ -487,9 +487,9 @@ namespace CommonFrontEnd.ViewModel.Touchline
                     MarketWatchModel model = new MarketWatchModel();
                     model.Index = ObjTouchlineDataCollection.Count;
                     this.슥(model, ConstantStrings.DefaultString);
-                    if (실싿 != null && 실싿.IsActive)
+                    if (scripInsertWindow != null && scripInsertWindow.IsActive)
                     {
-                        실싿.Hide();
+                        scripInsertWindow.Hide();
                         ScripInsertUC_VM.TouchLineInsert = false;
                     }
                     return;
@@ -732,9 +732,9 @@ namespace CommonFrontEnd.ViewModel.Touchline
                     SubscribeList.SubscribeScripMemory.objMasterSubscribeScrip.TryAdd(ScripCode, subsc);
                 
                 isWatchChanged = true;
-                if (실싿 != null && 실싿.IsActive)
+                if (scripInsertWindow != null && scripInsertWindow.IsActive)
                 {
-                    실싿.Hide();
+                    scripInsertWindow.Hide();
                     ScripInsertUC_VM.TouchLineInsert = false;
                 }
                 SearchTemplist = ObjTouchlineDataCollection.Cast<MarketWatchModel>().ToList();

@@ -321,7 +321,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
 
                         // counter is taken before the list is cleared so it still holds the
                         // previous tab's row count.
-                        counter = 싈쌡.Count;
+                        counter = ObjTouchlineDataCollection.Count;
 
                         // NSE scrips are unsubscribed only when leaving a user-defined watch,
                         // because only those watches subscribe to them here.
@@ -330,7 +330,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
                             UnsubscribeForNseScrip();
                         }
 
-                        싈쌡.Clear();
+                        ObjTouchlineDataCollection.Clear();
                         // The decimal locator is read from the entry keyed 1 in the master
                         // dictionary; when that key is absent FirstOrDefault yields 0.
                         decimalLocator = MasterSharedMemory.objMasterDicSyb.Where(lst => lst.Key == 1).Select(lst => lst.Value.DecimalLocatorSyb).FirstOrDefault();
@@ -443,7 +443,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
                                 objMrktwatch.IsVisible = true;
                                 DecimalPnt = CommonFunctions.GetDecimal(objMrktwatch.Scriptcode0, Enumerations.Exchange.ZALVITRO, Enumerations.Segment.Equity);
 
-                                싈쌡.Add(objMrktwatch);
+                                ObjTouchlineDataCollection.Add(objMrktwatch);
                                 #endregion
 
                             }
@@ -482,7 +482,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
                                             objMrktwatch.Index = IxCount++;
                                             objMrktwatch.IsVisible = true;
                                             DecimalPnt = CommonFunctions.GetDecimal(objMrktwatch.Scriptcode0, Enumerations.Exchange.ZALVITRO, Enumerations.Segment.Equity);
-                                            싈쌡.Add(objMrktwatch);
+                                            ObjTouchlineDataCollection.Add(objMrktwatch);
                                         }
                                         else
                                             continue;
@@ -516,7 +516,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
                                             objMrktwatch.Index = IxCount++;
                                             objMrktwatch.IsVisible = true;
                                             DecimalPnt = CommonFunctions.GetDecimal(objMrktwatch.Scriptcode0, Enumerations.Exchange.ZALVITRO, Enumerations.Segment.Equity);
-                                            싈쌡.Add(objMrktwatch);
+                                            ObjTouchlineDataCollection.Add(objMrktwatch);
 
                                         }
                                         else
@@ -551,7 +551,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
                                             objMrktwatch.Index = IxCount++;
                                             objMrktwatch.IsVisible = true;
                                             DecimalPnt = CommonFunctions.GetDecimal(objMrktwatch.Scriptcode0, Enumerations.Exchange.ZALVITRO, Enumerations.Segment.Equity);
-                                            싈쌡.Add(objMrktwatch);
+                                            ObjTouchlineDataCollection.Add(objMrktwatch);
                                         }
                                         else
                                             continue;
@@ -583,7 +583,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
                                             objMrktwatch.Index = IxCount++;
                                             objMrktwatch.IsVisible = true;
                                             DecimalPnt = CommonFunctions.GetDecimal(objMrktwatch.Scriptcode0, Enumerations.Exchange.ZALVITRO, Enumerations.Segment.Equity);
-                                            싈쌡.Add(objMrktwatch);
+                                            ObjTouchlineDataCollection.Add(objMrktwatch);
                                         }
                                         else
                                             continue;

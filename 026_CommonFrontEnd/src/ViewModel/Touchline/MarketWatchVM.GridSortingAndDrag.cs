@@ -44,11 +44,11 @@ namespace CommonFrontEnd.ViewModel.Touchline
 
                 TouchLineList.Clear();
 
-                // Walks the visible window of rows, from 싈슫 through 싈슫 + 싈슯 inclusive, and stops
+                // Walks the visible window of rows, from firstVisibleRow through firstVisibleRow + visibleRowCount inclusive, and stops
                 // early at the end of the grid. Only rows in this window end up in TouchLineList
                 // and in the master subscription map, which is cleared first, so rows scrolled out
                 // of view are dropped from live quotes on every call.
-                for (int cnt = 싈슫; cnt <= 싈슫 + 싈슯; cnt++)
+                for (int cnt = firstVisibleRow; cnt <= firstVisibleRow + visibleRowCount; cnt++)
                 {
                     if (cnt >= dataGrid.Items.Count)
                         break;
@@ -273,7 +273,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
 
                 if (ScripProfilingCombo.Any(x => x.Contains(MarketWatchModel.DefaultProfileName.MarketWatch1.ToString())))
                 {
-                    userDefineFile = Path.Combine(실쌜.ToString(), MarketWatchModel.DefaultProfileName.MarketWatch1.ToString());
+                    userDefineFile = Path.Combine(marketWatchDirectory.ToString(), MarketWatchModel.DefaultProfileName.MarketWatch1.ToString());
                     if (File.Exists(userDefineFile + Properties.Settings.Default.TLEXT))
                         values = File.ReadAllLines(userDefineFile + Properties.Settings.Default.TLEXT);
                     TabName = MarketWatchModel.DefaultProfileName.MarketWatch1.ToString();
@@ -283,7 +283,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
                 }
                 else if (ScripProfilingCombo.Any(x => x.Contains(MarketWatchModel.DefaultProfileName.MarketWatchExchange.ToString())))
                 {
-                    userDefineFile = Path.Combine(실쌜.ToString(), MarketWatchModel.DefaultProfileName.MarketWatchExchange.ToString());
+                    userDefineFile = Path.Combine(marketWatchDirectory.ToString(), MarketWatchModel.DefaultProfileName.MarketWatchExchange.ToString());
                     if (File.Exists(userDefineFile + Properties.Settings.Default.TLEXT))
                         values = File.ReadAllLines(userDefineFile + Properties.Settings.Default.TLEXT);
                     TabName = MarketWatchModel.DefaultProfileName.MarketWatchExchange.ToString();
@@ -309,7 +309,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
                 List<MarketWatchModel> MarketWatchData = new List<MarketWatchModel>();
                 // Rows are reordered in a copy, and the bound collection is then rebuilt from it.
                 // This keeps the grid from seeing a remove and an insert as separate live changes.
-                MarketWatchData = 싈쌡.ToList();
+                MarketWatchData = ObjTouchlineDataCollection.ToList();
 
                 int marketWatchIdx = 0;
                 MarketWatchModel item = null;

@@ -41,7 +41,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
                         {
                             if (ObjTouchlineDataCollection != null)
                                 ObjTouchlineDataCollection.Clear();
-                            string filePath = Path.Combine(실쌜.ToString(), TabType);
+                            string filePath = Path.Combine(marketWatchDirectory.ToString(), TabType);
                             if (File.Exists(filePath + ".txt"))
                             {
                                 try

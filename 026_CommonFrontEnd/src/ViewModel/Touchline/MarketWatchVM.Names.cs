@@ -14,11 +14,9 @@ namespace CommonFrontEnd.ViewModel.Touchline
         // The rows of the touchline grid, read under these names too.
         private ObservableCollection<MarketWatchModel> touchlineRows => ObjTouchlineDataCollection;
         private ObservableCollection<MarketWatchModel> objTouchlineDataCollection => ObjTouchlineDataCollection;
-        private ObservableCollection<MarketWatchModel> 싈쌡 { get { return ObjTouchlineDataCollection; } set { ObjTouchlineDataCollection = value; } }
 
         // The timer that ends a typed search, created by the constructors and restarted by the key handler.
         private static Timer timerForSearching;
-        private static Timer 싈슳 { get { return timerForSearching; } set { timerForSearching = value; } }
         private static void OnTimerElapsed(object sender, ElapsedEventArgs e) => _OnTimedEvent(sender, e);
 
         // The tokens of the latest subscription reply.
@@ -29,21 +27,12 @@ namespace CommonFrontEnd.ViewModel.Touchline
         private int visibleRowCount;
         private int start { get { return firstVisibleRow; } set { firstVisibleRow = value; } }
         private int end { get { return visibleRowCount; } set { visibleRowCount = value; } }
-        private int 싈슫 => firstVisibleRow;
-        private int 싈슯 => visibleRowCount;
 
         // The scrip insert window of the touchline.
         private readonly Window scripInsertWindow = new Window();
-        private Window 실싿 => scripInsertWindow;
 
         // The folder of the saved market watch files.
         private static readonly DirectoryInfo marketWatchDirectory = new DirectoryInfo(Path.GetFullPath(Path.Combine(System.Environment.CurrentDirectory, CommonConstants.MARKETWATCHCONFIG)));
-        private static DirectoryInfo 실쌜 => marketWatchDirectory;
-
-        // The groups of the market movers list, and the tab whose watch is loaded.
-        private static List<string> 싈싷 => GroupCombo;
-        private static string 실시 => TabName;
-        private static string 실슪 => TabType;
 
         public partial class TlineListData
         {

@@ -101,9 +101,9 @@ namespace CommonFrontEnd.ViewModel.Touchline
             Profiling.TouchlineColorVariable.GetInstance.PropertyChanged += (sender, e) => LoadTouchlineColors();
             searchString = b.wn.슱();
             searchStringCnt = 0;
-            싈슳 = new System.Timers.Timer();
-            싈슳.Interval = 1000d;
-            싈슳.Elapsed += new System.Timers.ElapsedEventHandler(OnTimerElapsed);
+            timerForSearching = new System.Timers.Timer();
+            timerForSearching.Interval = 1000d;
+            timerForSearching.Elapsed += new System.Timers.ElapsedEventHandler(OnTimerElapsed);
             objMktMoverTimer += new Action<string, string>(FetchMarketMovers);
             TouchlineLock = new object();
             _objVM = this;
@@ -136,9 +136,9 @@ namespace CommonFrontEnd.ViewModel.Touchline
             Profiling.TouchlineColorVariable.GetInstance.PropertyChanged += (sender, e) => LoadTouchlineColors();
             searchString = b.wn.슱();
             searchStringCnt = 0;
-            싈슳 = new System.Timers.Timer();
-            싈슳.Interval = 1000d;
-            싈슳.Elapsed += new System.Timers.ElapsedEventHandler(OnTimerElapsed);
+            timerForSearching = new System.Timers.Timer();
+            timerForSearching.Interval = 1000d;
+            timerForSearching.Elapsed += new System.Timers.ElapsedEventHandler(OnTimerElapsed);
             objMktMoverTimer += new Action<string, string>(FetchMarketMovers);
             TouchlineLock = new object();
             _objVM = this;
@@ -170,9 +170,9 @@ namespace CommonFrontEnd.ViewModel.Touchline
             LoadTouchlineColors();
             searchString = b.wn.슱();
             searchStringCnt = 0;
-            싈슳 = new System.Timers.Timer();
-            싈슳.Interval = 2000d;
-            싈슳.Elapsed += new System.Timers.ElapsedEventHandler(OnTimerElapsed);
+            timerForSearching = new System.Timers.Timer();
+            timerForSearching.Interval = 2000d;
+            timerForSearching.Elapsed += new System.Timers.ElapsedEventHandler(OnTimerElapsed);
             objMktMoverTimer += new Action<string, string>(FetchMarketMovers);
         }
 
@@ -392,7 +392,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
                             TabName = value;
                             TabType = value;
                             FileType = Type;
-                            strFilePath = Path.Combine(실쌜.ToString(), value);
+                            strFilePath = Path.Combine(marketWatchDirectory.ToString(), value);
                             // The profile file sits under the profile folder, named after the
                             // profile plus a fixed extension. ReadAllLines throws if the file has
                             // been deleted since the combo was filled.

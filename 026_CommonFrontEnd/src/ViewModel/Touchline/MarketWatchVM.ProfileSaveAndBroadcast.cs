@@ -191,7 +191,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
                     MessageBox.Show(resxMarketWatchConstants.NOSAVE + Global.UserDetails.SelectedTabType, resxMarketWatchConstants.COMMONFRONTEND, MessageBoxButton.OK, MessageBoxImage.Error);
                 else
                 {
-                    string strWatchFilePath = 실쌜.ToString() + Global.UserDetails.SelectedTab + resxMarketWatchConstants.BWL_FILE_EXTENSION;
+                    string strWatchFilePath = marketWatchDirectory.ToString() + Global.UserDetails.SelectedTab + resxMarketWatchConstants.BWL_FILE_EXTENSION;
 
                     // The file is rewritten only when it already exists. When it is missing,
                     // nothing is written, but the changed flag is still cleared and the success
@@ -408,7 +408,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
         /// </summary>
         public void Initialize()
         {
-            싈쌡 = new ObservableCollection<MarketWatchModel>();
+            ObjTouchlineDataCollection = new ObservableCollection<MarketWatchModel>();
             TouchLineList = new LinkedList<TlineListData>();
             PreTouchLineList = new LinkedList<TlineListData>();
             SearchTemplist = new List<MarketWatchModel>();

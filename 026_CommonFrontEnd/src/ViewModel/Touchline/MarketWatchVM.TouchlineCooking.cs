@@ -54,7 +54,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
                                 // The list is cleared before the file is read, so the file's
                                 // contents replace the list rather than adding to it.
                                 ObjTouchlineDataCollection?.Clear();
-                                string mwpath = Path.Combine(실쌜.ToString(), TabType);
+                                string mwpath = Path.Combine(marketWatchDirectory.ToString(), TabType);
                                 if (File.Exists(mwpath + Constants.MarketWatchFileExtension))
                                 {
                                     try

@@ -623,7 +623,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
             {
                 MarketMoversSelectedItem = MarketMoversCombo[0];
                 // The movers selection and GroupSelectedItem are reset together.
-                GroupSelectedItem = 싈싷[0];
+                GroupSelectedItem = GroupCombo[0];
             }
         }
         public bool DeleteTabItems_Click(object control)
@@ -811,38 +811,38 @@ namespace CommonFrontEnd.ViewModel.Touchline
         }
         public void MarketWatchCheck()
         {
-            if (실슪.ToUpper() == FileTypeConstants.PRO)
+            if (TabType.ToUpper() == FileTypeConstants.PRO)
             {
-                CheckNLoadUserDefaultProfile(실시, 실슪);
+                CheckNLoadUserDefaultProfile(TabName, TabType);
             }
-            else if (실슪.ToUpper() == FileTypeConstants.IndicesFile)
+            else if (TabType.ToUpper() == FileTypeConstants.IndicesFile)
             {
-                CheckNLoadIndicesProfile(실시, 실슪);
+                CheckNLoadIndicesProfile(TabName, TabType);
             }
-            else if (실슪.ToUpper() == FileTypeConstants.PreConstant)
+            else if (TabType.ToUpper() == FileTypeConstants.PreConstant)
             {
-                CheckNLoadPredefinedProfile(실시, 실슪);
+                CheckNLoadPredefinedProfile(TabName, TabType);
             }
-            else if (실슪.ToUpper() == FileTypeConstants.MarketsConstant)
+            else if (TabType.ToUpper() == FileTypeConstants.MarketsConstant)
             {
                 char[] delimiterGroup = { '-' };
-                string[] strVal = 실시.Split(delimiterGroup, 2);
+                string[] strVal = TabName.Split(delimiterGroup, 2);
                 // Trim removes any of these characters from both ends, not a literal "-Group "
                 // prefix. For example, "Group A" becomes "A", but "Group Top" becomes "T".
                 char[] charsToTrim = { '-', 'G', 'r', 'o', 'u', 'p', ' ' };
                 string MarketMoverName = strVal[0];
                 string GroupName = strVal[1].Trim(charsToTrim);
-                CheckNLoadMarketMoversProfile(MarketMoverName, GroupName, 실슪);
+                CheckNLoadMarketMoversProfile(MarketMoverName, GroupName, TabType);
             }
         }
         public void UnsubscribeForNseScrip()
         {
-            // A null 싈쌡 sends no request.
-            if (싈쌡 != null)
+            // A null ObjTouchlineDataCollection sends no request.
+            if (ObjTouchlineDataCollection != null)
             {
-                for (int i = 0; i < 싈쌡.Count; i++)
+                for (int i = 0; i < ObjTouchlineDataCollection.Count; i++)
                 {
-                    long MWSCode = 싈쌡[i].Scriptcode0;
+                    long MWSCode = ObjTouchlineDataCollection[i].Scriptcode0;
                     string SegmentId = CommonFunctions.GetSegmentID(MWSCode);
                     if (SegmentId == CaptionBOW.NSESegment)
                     {

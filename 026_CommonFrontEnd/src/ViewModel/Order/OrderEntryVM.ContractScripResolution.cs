@@ -25,15 +25,15 @@ namespace CommonFrontEnd.ViewModel.Order
                     // A fresh filter is built on every call so that the criteria of an earlier
                     // instrument type never carry over into this lookup.
                     var filter = new mz();
-                    filter.싟싮쌒 = string.Empty;
-                    filter.싟싮식 = string.Empty;
-                    filter.싟싮싗 = string.Empty;
-                    filter.싟싮싮 = string.Empty;
-                    filter.싟싮쌛 = string.Empty;
+                    filter.InstrumentType = string.Empty;
+                    filter.OptionType = string.Empty;
+                    filter.UnderlyingAsset = string.Empty;
+                    filter.ExpiryDate = string.Empty;
+                    filter.StrikePrice = string.Empty;
                     var weeklyContractType = b.wn.싏싐();
                     // Zero here and in the lines above means no instrument-type, option-type or
                     // numeric series criterion until a branch below sets one.
-                    filter.싟싮싂 = 0;
+                    filter.ComplexInstrumentType = 0;
                     // Series whose complex instrument type equals 5 are kept or skipped below
                     // according to the selected series type.
                     var complexInstrumentType = 5;
@@ -45,11 +45,11 @@ namespace CommonFrontEnd.ViewModel.Order
 
                     // Null selections become empty strings so the filter predicates compare
                     // strings and never see null.
-                    filter.싟싮싗 = UnderAssetSelected ?? string.Empty;
+                    filter.UnderlyingAsset = UnderAssetSelected ?? string.Empty;
 
-                    filter.싟싮싮 = ExpDateSelected ?? string.Empty;
+                    filter.ExpiryDate = ExpDateSelected ?? string.Empty;
 
-                    filter.싟싮쌛 = StkPriceSelected ?? string.Empty;
+                    filter.StrikePrice = StkPriceSelected ?? string.Empty;
 
 
                     if (segment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Derivative.ToString())
@@ -58,45 +58,45 @@ namespace CommonFrontEnd.ViewModel.Order
                         // strike-price entry applies: futures switch it off, options switch it on.
                         if (IntrTypeSelected == CommonFrontEnd.Common.Enumerations.Order.DervInstrumentType.FutIndex.ToString())
                         {
-                            filter.싟싮쌒 = b.wn.슴슱();
+                            filter.InstrumentType = b.wn.슴슱();
                             StrikePriceEnable = false;
 
                         }
                         else if (IntrTypeSelected == CommonFrontEnd.Common.Enumerations.Order.DervInstrumentType.FutStock.ToString())
                         {
-                            filter.싟싮쌒 = b.wn.슴쌄();
+                            filter.InstrumentType = b.wn.슴쌄();
                             StrikePriceEnable = false;
 
                         }
                         else if (IntrTypeSelected == CommonFrontEnd.Common.Enumerations.Order.DervInstrumentType.CallIndex.ToString())
                         {
-                            filter.싟싮쌒 = b.wn.슴슭();
-                            filter.싟싮식 = b.wn.슴식();
+                            filter.InstrumentType = b.wn.슴슭();
+                            filter.OptionType = b.wn.슴식();
                             StrikePriceEnable = true;
                         }
                         else if (IntrTypeSelected == CommonFrontEnd.Common.Enumerations.Order.DervInstrumentType.CallStock.ToString())
                         {
-                            filter.싟싮쌒 = b.wn.슴슪();
-                            filter.싟싮식 = b.wn.슴식();
+                            filter.InstrumentType = b.wn.슴슪();
+                            filter.OptionType = b.wn.슴식();
                             StrikePriceEnable = true;
                         }
                         else if (IntrTypeSelected == CommonFrontEnd.Common.Enumerations.Order.DervInstrumentType.PutIndex.ToString())
                         {
-                            filter.싟싮쌒 = b.wn.슴슭();
-                            filter.싟싮식 = b.wn.슴싈();
+                            filter.InstrumentType = b.wn.슴슭();
+                            filter.OptionType = b.wn.슴싈();
                             StrikePriceEnable = true;
                         }
                         else if (IntrTypeSelected == CommonFrontEnd.Common.Enumerations.Order.DervInstrumentType.PutStock.ToString())
                         {
-                            filter.싟싮쌒 = b.wn.슴슪();
-                            filter.싟싮식 = b.wn.슴싈();
+                            filter.InstrumentType = b.wn.슴슪();
+                            filter.OptionType = b.wn.슴싈();
                             StrikePriceEnable = true;
                         }
                         else if (IntrTypeSelected == CommonFrontEnd.Common.Enumerations.Order.DervInstrumentType.PairOption.ToString())
                         {
                             // Pair options are matched on the numeric criterion set here instead
                             // of an instrument-type string.
-                            filter.싟싮싂 = 15;
+                            filter.ComplexInstrumentType = 15;
                             StrikePriceEnable = true;
                         }
 
@@ -109,16 +109,16 @@ namespace CommonFrontEnd.ViewModel.Order
                             double optPrice;
                             // A strike that fails to parse leaves the value at 0, and the lookup
                             // then runs with a strike of "0".
-                            double.TryParse(filter.싟싮쌛, out optPrice);
+                            double.TryParse(filter.StrikePrice, out optPrice);
                             // Derivative strikes are compared in hundredths of the entered price,
                             // for example 1234.5 becomes "123450".
-                            filter.싟싮쌛 = Convert.ToInt64(optPrice * 100).ToString();
+                            filter.StrikePrice = Convert.ToInt64(optPrice * 100).ToString();
 
 
                             // Only the first entry that passes every check is taken; which entry
                             // wins among several matches depends on the dictionary's enumeration
                             // order.
-                            foreach (var tokenScripMapping in MasterSharedMemory.objMasterDerivativeDictBaseZALVITRO.Values.Cast<DerivativeMasterBase>().Where(filter.슥)
+                            foreach (var tokenScripMapping in MasterSharedMemory.objMasterDerivativeDictBaseZALVITRO.Values.Cast<DerivativeMasterBase>().Where(filter.MatchesComplexContract)
                                  .Select(mq.싟싯실.SelectDerivative1))
                             {
                                 // Weekly contracts are skipped unless the weekly-series checkbox
@@ -136,10 +136,10 @@ namespace CommonFrontEnd.ViewModel.Order
                         else if (IntrTypeSelected != CommonFrontEnd.Common.Enumerations.Order.DervInstrumentType.FutIndex.ToString() && IntrTypeSelected != CommonFrontEnd.Common.Enumerations.Order.DervInstrumentType.FutStock.ToString())
                         {
                             double optPrice;
-                            double.TryParse(filter.싟싮쌛, out optPrice);
-                            filter.싟싮쌛 = Convert.ToInt64(optPrice * 100).ToString();
+                            double.TryParse(filter.StrikePrice, out optPrice);
+                            filter.StrikePrice = Convert.ToInt64(optPrice * 100).ToString();
 
-                            foreach (var tokenScripMapping in MasterSharedMemory.objMasterDerivativeDictBaseZALVITRO.Values.Cast<DerivativeMasterBase>().Where(filter.싟)
+                            foreach (var tokenScripMapping in MasterSharedMemory.objMasterDerivativeDictBaseZALVITRO.Values.Cast<DerivativeMasterBase>().Where(filter.MatchesOption)
                                  .Select(mq.싟싯실.SelectDerivative2))
                             {
                                 if (!WeeklySeriesChk && tokenScripMapping.ContractType == weeklyContractType) continue;
@@ -155,7 +155,7 @@ namespace CommonFrontEnd.ViewModel.Order
                         {
                             // Futures are matched without a strike, so the entered strike is left
                             // unscaled here.
-                            foreach (var tokenScripMapping in MasterSharedMemory.objMasterDerivativeDictBaseZALVITRO.Values.Cast<DerivativeMasterBase>().Where(filter.신)
+                            foreach (var tokenScripMapping in MasterSharedMemory.objMasterDerivativeDictBaseZALVITRO.Values.Cast<DerivativeMasterBase>().Where(filter.MatchesFuture)
                                  .Select(mq.싟싯실.SelectDerivative3))
                             {
                                 if (!WeeklySeriesChk && tokenScripMapping.ContractType == weeklyContractType) continue;
@@ -192,31 +192,31 @@ namespace CommonFrontEnd.ViewModel.Order
                     {
                         if (IntrTypeSelected == CommonFrontEnd.Common.Enumerations.Order.CurrInstrumentType.Future.ToString())
                         {
-                            filter.싟싮쌒 = b.wn.슴싗();
+                            filter.InstrumentType = b.wn.슴싗();
                             StrikePriceEnable = false;
                         }
                         else if (IntrTypeSelected == CommonFrontEnd.Common.Enumerations.Order.CurrInstrumentType.Call.ToString())
                         {
-                            filter.싟싮쌒 = b.wn.슴싗();
-                            filter.싟싮식 = b.wn.슴식();
+                            filter.InstrumentType = b.wn.슴싗();
+                            filter.OptionType = b.wn.슴식();
                             StrikePriceEnable = true;
                         }
                         else if (IntrTypeSelected == CommonFrontEnd.Common.Enumerations.Order.CurrInstrumentType.Put.ToString())
                         {
-                            filter.싟싮쌒 = b.wn.슴싗();
-                            filter.싟싮식 = b.wn.슴싈();
+                            filter.InstrumentType = b.wn.슴싗();
+                            filter.OptionType = b.wn.슴싈();
                             StrikePriceEnable = true;
                         }
                         else if (IntrTypeSelected == CommonFrontEnd.Common.Enumerations.Order.CurrInstrumentType.PairOption.ToString())
                         {
-                            filter.싟싮싂 = 15;
+                            filter.ComplexInstrumentType = 15;
                             StrikePriceEnable = true;
                         }
                         else if (IntrTypeSelected == CommonFrontEnd.Common.Enumerations.Order.CurrInstrumentType.Straddle.ToString())
                         {
                             // Straddles share the pair-option path, matched on their own numeric
                             // criterion.
-                            filter.싟싮싂 = 28;
+                            filter.ComplexInstrumentType = 28;
                             StrikePriceEnable = true;
                         }
 
@@ -224,12 +224,12 @@ namespace CommonFrontEnd.ViewModel.Order
                             || IntrTypeSelected == CommonFrontEnd.Common.Enumerations.Order.CurrInstrumentType.Straddle.ToString())
                         {
                             double optPrice;
-                            double.TryParse(filter.싟싮쌛, out optPrice);
+                            double.TryParse(filter.StrikePrice, out optPrice);
                             // Currency strikes use a factor of 10000 instead of 100, for example
                             // 74.2525 becomes "742525".
-                            filter.싟싮쌛 = Convert.ToInt64(optPrice * 10000).ToString();
+                            filter.StrikePrice = Convert.ToInt64(optPrice * 10000).ToString();
 
-                            foreach (var tokenScripMapping in MasterSharedMemory.objMasterCurrencyDictBaseZALVITRO.Values.Cast<CurrencyMasterBase>().Where(filter.슥)
+                            foreach (var tokenScripMapping in MasterSharedMemory.objMasterCurrencyDictBaseZALVITRO.Values.Cast<CurrencyMasterBase>().Where(filter.MatchesComplexContract)
                                  .Select(mq.싟싯실.SelectCurrency1))
                             {
                                 if (!WeeklySeriesChk && tokenScripMapping.ContractType == weeklyContractType) continue;
@@ -242,10 +242,10 @@ namespace CommonFrontEnd.ViewModel.Order
                         else if (IntrTypeSelected == CommonFrontEnd.Common.Enumerations.Order.CurrInstrumentType.Call.ToString() || IntrTypeSelected == CommonFrontEnd.Common.Enumerations.Order.CurrInstrumentType.Put.ToString())
                         {
                             double optPrice;
-                            double.TryParse(filter.싟싮쌛, out optPrice);
-                            filter.싟싮쌛 = Convert.ToInt64(optPrice * 10000).ToString();
+                            double.TryParse(filter.StrikePrice, out optPrice);
+                            filter.StrikePrice = Convert.ToInt64(optPrice * 10000).ToString();
 
-                            foreach (var tokenScripMapping in MasterSharedMemory.objMasterCurrencyDictBaseZALVITRO.Values.Cast<CurrencyMasterBase>().Where(filter.싟)
+                            foreach (var tokenScripMapping in MasterSharedMemory.objMasterCurrencyDictBaseZALVITRO.Values.Cast<CurrencyMasterBase>().Where(filter.MatchesOption)
                                  .Select(mq.싟싯실.SelectCurrency2))
                             {
                                 if (!WeeklySeriesChk && tokenScripMapping.ContractType == weeklyContractType) continue;
@@ -260,7 +260,7 @@ namespace CommonFrontEnd.ViewModel.Order
                         }
                         else if (IntrTypeSelected == CommonFrontEnd.Common.Enumerations.Order.CurrInstrumentType.Future.ToString())
                         {
-                            foreach (var tokenScripMapping in MasterSharedMemory.objMasterCurrencyDictBaseZALVITRO.Values.Cast<CurrencyMasterBase>().Where(filter.신)
+                            foreach (var tokenScripMapping in MasterSharedMemory.objMasterCurrencyDictBaseZALVITRO.Values.Cast<CurrencyMasterBase>().Where(filter.MatchesFuture)
                                  .Select(mq.싟싯실.SelectCurrency3))
                             {
                                 if (!WeeklySeriesChk && tokenScripMapping.ContractType == weeklyContractType) continue;
@@ -293,19 +293,19 @@ namespace CommonFrontEnd.ViewModel.Order
                     {
                         if (IntrTypeSelected == CommonFrontEnd.Common.Enumerations.Order.ZALVITROCommodityInstrumentType.Future.ToString())
                         {
-                            filter.싟싮쌒 = b.wn.슱쌏();
+                            filter.InstrumentType = b.wn.슱쌏();
                             StrikePriceEnable = false;
                         }
                         else if (IntrTypeSelected == CommonFrontEnd.Common.Enumerations.Order.ZALVITROCommodityInstrumentType.Call.ToString())
                         {
-                            filter.싟싮쌒 = b.wn.슱쌐();
-                            filter.싟싮식 = b.wn.슴식();
+                            filter.InstrumentType = b.wn.슱쌐();
+                            filter.OptionType = b.wn.슴식();
                             StrikePriceEnable = true;
                         }
                         else if (IntrTypeSelected == CommonFrontEnd.Common.Enumerations.Order.ZALVITROCommodityInstrumentType.Put.ToString())
                         {
-                            filter.싟싮쌒 = b.wn.슱쌐();
-                            filter.싟싮식 = b.wn.슴싈();
+                            filter.InstrumentType = b.wn.슱쌐();
+                            filter.OptionType = b.wn.슴싈();
                             StrikePriceEnable = true;
                         }
 
@@ -313,15 +313,15 @@ namespace CommonFrontEnd.ViewModel.Order
                         if (IntrTypeSelected == CommonFrontEnd.Common.Enumerations.Order.ZALVITROCommodityInstrumentType.Call.ToString() || IntrTypeSelected == CommonFrontEnd.Common.Enumerations.Order.ZALVITROCommodityInstrumentType.Put.ToString())
                         {
                             double optPrice;
-                            double.TryParse(filter.싟싮쌛, out optPrice);
+                            double.TryParse(filter.StrikePrice, out optPrice);
                             // Commodity strikes are scaled by 100 like derivative strikes.
-                            filter.싟싮쌛 = Convert.ToInt64(optPrice * 100).ToString();
+                            filter.StrikePrice = Convert.ToInt64(optPrice * 100).ToString();
 
 
                             // Commodity entries expose ContractTokenNumber rather than
                             // ContractTokenNum, so this loop cannot share code with the other
                             // segments.
-                            foreach (var tokenScripMapping in MasterSharedMemory.objMasterCommodityDictBaseZALVITRO.Values.Cast<ZALVITROCommodityMasterBaseCO>().Where(filter.슥)
+                            foreach (var tokenScripMapping in MasterSharedMemory.objMasterCommodityDictBaseZALVITRO.Values.Cast<ZALVITROCommodityMasterBaseCO>().Where(filter.MatchesOption)
                                  .Select(mq.싟싯실.SelectCommodity1))
                             {
                                 if (SelectedSeriesType == b.wn.쌢싓() && tokenScripMapping.ComplexInstrumentType == complexInstrumentType) continue;
@@ -334,7 +334,7 @@ namespace CommonFrontEnd.ViewModel.Order
                         }
                         else if (IntrTypeSelected == CommonFrontEnd.Common.Enumerations.Order.ZALVITROCommodityInstrumentType.Future.ToString())
                         {
-                            foreach (var tokenScripMapping in MasterSharedMemory.objMasterCommodityDictBaseZALVITRO.Values.Cast<ZALVITROCommodityMasterBaseCO>().Where(filter.싟)
+                            foreach (var tokenScripMapping in MasterSharedMemory.objMasterCommodityDictBaseZALVITRO.Values.Cast<ZALVITROCommodityMasterBaseCO>().Where(filter.MatchesFuture)
                                   .Select(mq.싟싯실.SelectCommodity2))
                             {
                                 if (SelectedSeriesType == b.wn.쌢싓() && tokenScripMapping.ComplexInstrumentType == complexInstrumentType) continue;

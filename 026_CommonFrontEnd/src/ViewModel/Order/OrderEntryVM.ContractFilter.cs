@@ -9,7 +9,7 @@ namespace CommonFrontEnd.ViewModel.Order
         /// strike in hundredths, complex instrument type) and its three predicates: the
         /// complex-instrument contract, the option and the future.
         /// </summary>
-        private sealed class mz
+        private sealed class ContractFilter
         {
             public string InstrumentType;
             public string OptionType;

@@ -24,7 +24,7 @@ namespace CommonFrontEnd.ViewModel.Order
                 {
                     // A fresh filter is built on every call so that the criteria of an earlier
                     // instrument type never carry over into this lookup.
-                    var filter = new mz();
+                    var filter = new ContractFilter();
                     filter.InstrumentType = string.Empty;
                     filter.OptionType = string.Empty;
                     filter.UnderlyingAsset = string.Empty;

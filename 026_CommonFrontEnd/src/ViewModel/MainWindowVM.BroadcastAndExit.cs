@@ -51,93 +51,93 @@ public sealed partial class MainWindowVM : BaseViewModel, INotifyPropertyChanged
                 {
                     // Whichever index-code-1 tick first lands in seconds 0–19 arms the 20-second
                     // cycle. Ticks before that only refresh the display values.
-                    if (obj.Second >= 0 && obj.Second <= 19 && !싥싑)
+                    if (obj.Second >= 0 && obj.Second <= 19 && !blackWindowCycleArmed)
                     {
-                        싥싑 = true;
+                        blackWindowCycleArmed = true;
                     }
 
-                    // The flags 싥싒, 싥싢 and 싥쌖 step the window through the 0–19, 20–39 and 40–59
+                    // The flags firstBandDue, secondBandDue and thirdBandDue step the window through the 0–19, 20–39 and 40–59
                     // second bands. Each branch clears the current band's flag and sets the next
                     // one, so a band handles only its first tick. When a previous window exists,
                     // it is closed before a new one opens.
-                    if (obj.IndexCode == 1 && 싥싑)
+                    if (obj.IndexCode == 1 && blackWindowCycleArmed)
                     {
                         싥싓 = false;
-                        // 싥싒 starts a 0–19 band without closing anything. 싥습 and DummyVal keep the
+                        // firstBandDue starts a 0–19 band without closing anything. blackWindowTick and DummyVal keep the
                         // tick that opened the window so the later close can use the same object
                         // and value.
-                        if (싥싒 && (obj.Second >= 0 && obj.Second <= 19))
+                        if (firstBandDue && (obj.Second >= 0 && obj.Second <= 19))
                         {
-                            싥싒 = false;
-                            싥싢 = true;
-                            싥쌖 = false;
+                            firstBandDue = false;
+                            secondBandDue = true;
+                            thirdBandDue = false;
                             싥싓 = true;
                             callformblackwindow(obj, false, obj.IndexValue, false);
-                            싥습 = obj;
+                            blackWindowTick = obj;
                             DummyVal = obj.IndexValue;
                         }
-                        else if (싥싒 && (obj.Second >= 20 && obj.Second <= 39))
+                        else if (firstBandDue && (obj.Second >= 20 && obj.Second <= 39))
                         {
-                            싥싒 = false;
-                            싥싢 = false;
-                            싥쌖 = true;
+                            firstBandDue = false;
+                            secondBandDue = false;
+                            thirdBandDue = true;
                             싥싓 = true;
 
                             //This call will close the opened black window at the end of 20 Seconds.
-                            callformblackwindow(싥습, true, DummyVal, false);
+                            callformblackwindow(blackWindowTick, true, DummyVal, false);
 
                             //This call will open the black window for next 20 Seconds.
                             callformblackwindow(obj, false, obj.IndexValue, false);
-                            싥습 = obj;
+                            blackWindowTick = obj;
                             DummyVal = obj.IndexValue;
                         }
-                        else if (싥싢 && (obj.Second >= 20 && obj.Second <= 39))
+                        else if (secondBandDue && (obj.Second >= 20 && obj.Second <= 39))
                         {
-                            싥싒 = false;
-                            싥싢 = false;
-                            싥쌖 = true;
+                            firstBandDue = false;
+                            secondBandDue = false;
+                            thirdBandDue = true;
                             싥싓 = true;
                             callformblackwindow(obj, false, obj.IndexValue, false);
-                            싥습 = obj;
+                            blackWindowTick = obj;
                             DummyVal = obj.IndexValue;
 
                         }
-                        else if (싥싢 && (obj.Second >= 40 && obj.Second <= 59))
+                        else if (secondBandDue && (obj.Second >= 40 && obj.Second <= 59))
                         {
-                            싥싒 = true;
-                            싥싢 = false;
-                            싥쌖 = false;
+                            firstBandDue = true;
+                            secondBandDue = false;
+                            thirdBandDue = false;
                             싥싓 = true;
 
                             //This call will close the opened black window at the end of 40 Seconds.
-                            callformblackwindow(싥습, true, DummyVal, false);
+                            callformblackwindow(blackWindowTick, true, DummyVal, false);
                             callformblackwindow(obj, false, obj.IndexValue, false);
                             //This call will open the black window for next 20 Seconds.
-                            싥습 = obj;
+                            blackWindowTick = obj;
                             DummyVal = obj.IndexValue;
                         }
-                        else if (싥쌖 && (obj.Second >= 40 && obj.Second <= 59))
+                        else if (thirdBandDue && (obj.Second >= 40 && obj.Second <= 59))
                         {
-                            싥싒 = true;
-                            싥싢 = false;
-                            싥쌖 = false;
+                            firstBandDue = true;
+                            secondBandDue = false;
+                            thirdBandDue = false;
                             싥싓 = true;
                             callformblackwindow(obj, false, obj.IndexValue, false);
-                            싥습 = obj;
+                            blackWindowTick = obj;
                             DummyVal = obj.IndexValue;
                         }
-                        else if (싥쌖 && (obj.Second >= 0 && obj.Second <= 19))
+                        else if (thirdBandDue && (obj.Second >= 0 && obj.Second <= 19))
                         {
-                            싥싒 = false;
-                            싥싢 = true;
-                            싥쌖 = false;
+                            firstBandDue = false;
+                            secondBandDue = true;
+                            thirdBandDue = false;
                             싥싓 = true;
 
                             //This call will close the opened black window at the end of 20 Seconds.
-                            callformblackwindow(싥습, true, DummyVal, false);
+                            callformblackwindow(blackWindowTick, true, DummyVal, false);
                             callformblackwindow(obj, false, obj.IndexValue, false);
                             //This call will open the black window for next 20 Seconds.
-                            싥습 = obj;
+                            blackWindowTick = obj;
                             DummyVal = obj.IndexValue;
                         }
                     }
@@ -161,16 +161,16 @@ public sealed partial class MainWindowVM : BaseViewModel, INotifyPropertyChanged
         {
             // Snapshot prices are stored scaled by 100. For example, a stored 6543210 displays as
             // 65432.10.
-            싥슷 = (Convert.ToDouble(IndexCloseMemory.iniIdxClosePriceDict[RoleInformationDetails.GETInstance.SensexTokenNo].IndexValue) / Math.Pow(10, 2));
+            sensexValue = (Convert.ToDouble(IndexCloseMemory.iniIdxClosePriceDict[RoleInformationDetails.GETInstance.SensexTokenNo].IndexValue) / Math.Pow(10, 2));
             // IndicatorPrevClose equal to 1 means an indicative close is present. Any other value
             // shows the close as 0, which later switches the close fields to the null text.
             if (IndexCloseMemory.iniIdxClosePriceDict[RoleInformationDetails.GETInstance.SensexTokenNo].IndicatorPrevClose == 1)
             {
-                싥쌌 = (Convert.ToDouble(IndexCloseMemory.iniIdxClosePriceDict[RoleInformationDetails.GETInstance.SensexTokenNo].IndicativeClose) / Math.Pow(10, 2));
+                sensexIndicativeClose = (Convert.ToDouble(IndexCloseMemory.iniIdxClosePriceDict[RoleInformationDetails.GETInstance.SensexTokenNo].IndicativeClose) / Math.Pow(10, 2));
             }
             else
             {
-                싥쌌 = 0;
+                sensexIndicativeClose = 0;
             }
 
 
@@ -179,43 +179,43 @@ public sealed partial class MainWindowVM : BaseViewModel, INotifyPropertyChanged
             // rather than showing the raw current value.
             if (IndexCloseMemory.iniIdxClosePriceDict[RoleInformationDetails.GETInstance.SensexTokenNo].IndicatorPrevClose == 0)
             {
-                싥싼 = Convert.ToDouble(obj.PreviousIndexClose / Math.Pow(10, 2));
-                if (싥싼 != 0)
+                sensexPreviousClose = Convert.ToDouble(obj.PreviousIndexClose / Math.Pow(10, 2));
+                if (sensexPreviousClose != 0)
                 {
-                    싥슸 = 싥슷 - 싥싼;
+                    sensexChange = sensexValue - sensexPreviousClose;
                 }
                 else
-                    싥슸 = 0;
+                    sensexChange = 0;
             }
             else
             {
-                싥싼 = FindClosePriceFromINI(IndexCloseMemory.iniIdxClosePriceDict[RoleInformationDetails.GETInstance.SensexTokenNo].IndexCode);
-                if (싥싼 != 0)
-                    싥슸 = 싥슷 - 싥싼;
+                sensexPreviousClose = FindClosePriceFromINI(IndexCloseMemory.iniIdxClosePriceDict[RoleInformationDetails.GETInstance.SensexTokenNo].IndexCode);
+                if (sensexPreviousClose != 0)
+                    sensexChange = sensexValue - sensexPreviousClose;
                 else
-                    싥슸 = 0;
+                    sensexChange = 0;
             }
             if (IndexCloseMemory.iniIdxClosePriceDict[RoleInformationDetails.GETInstance.SensexTokenNo].IndicatorPrevClose == 1)
             {
 
-                if (싥싼 != 0 && 싥쌌 != 0)
+                if (sensexPreviousClose != 0 && sensexIndicativeClose != 0)
                 {
                     // The close change needs both an indicative close and a previous close. If
                     // either is 0, the change is shown as 0 rather than a misleading difference.
-                    싥쌟 = 싥쌌 - 싥싼;
+                    sensexCloseChange = sensexIndicativeClose - sensexPreviousClose;
                 }
                 else
-                    싥쌟 = 0;
+                    sensexCloseChange = 0;
             }
             else
             {
-                싥쌟 = 0;
+                sensexCloseChange = 0;
             }
 
             FixedSensexTxtBlock = string.Format(UIInterations.FixedSensex);
-            CurrentValueTxtBlock = string.Format(UIInterations.GetCommonText, 싥슷);
-            if (싥쌌 != 0)
-                CurrentSensexCloseTxtBlock = string.Format(UIInterations.GetCommonText, 싥쌌);
+            CurrentValueTxtBlock = string.Format(UIInterations.GetCommonText, sensexValue);
+            if (sensexIndicativeClose != 0)
+                CurrentSensexCloseTxtBlock = string.Format(UIInterations.GetCommonText, sensexIndicativeClose);
             else
             {
                 CurrentSensexCloseTxtBlock = UIInterations.GetNullValue;
@@ -224,33 +224,33 @@ public sealed partial class MainWindowVM : BaseViewModel, INotifyPropertyChanged
 
             // Sign is shown by colour: white for zero or positive, red for negative. The value is
             // then negated so the text always shows the magnitude.
-            if (싥슸 >= 0)
+            if (sensexChange >= 0)
             {
                 if (mwindow != null)
                     synchronizationContext.Send(o => { mwindow.SENSEXTB.Foreground = UIInterations.GetWhiteForGroundColor; }, null);
-                ChangeInValueTxtBlock = string.Format(UIInterations.GetCommonText, 싥슸);
+                ChangeInValueTxtBlock = string.Format(UIInterations.GetCommonText, sensexChange);
             }
             else
             {
                 if (mwindow != null)
                     synchronizationContext.Send(o => { mwindow.SENSEXTB.Foreground = UIInterations.GetRedFontColor; }, null);
-                싥슸 *= -1;
-                ChangeInValueTxtBlock = string.Format(UIInterations.GetCommonText, 싥슸);
+                sensexChange *= -1;
+                ChangeInValueTxtBlock = string.Format(UIInterations.GetCommonText, sensexChange);
             }
-            if (싥쌌 != 0)
+            if (sensexIndicativeClose != 0)
             {
-                if (싥쌟 >= 0)
+                if (sensexCloseChange >= 0)
                 {
                     if (mwindow != null)
                         synchronizationContext.Send(o => { mwindow.SENSEXINDICATIVECLOSETB.Foreground = UIInterations.GetWhiteForGroundColor; }, null);
-                    ChangeInValueTxtBlock1 = string.Format(UIInterations.GetCommonText, 싥쌟);
+                    ChangeInValueTxtBlock1 = string.Format(UIInterations.GetCommonText, sensexCloseChange);
                 }
                 else
                 {
                     if (mwindow != null)
                         synchronizationContext.Send(o => { mwindow.SENSEXINDICATIVECLOSETB.Foreground = UIInterations.GetRedFontColor; }, null);
-                    싥쌟 *= -1;
-                    ChangeInValueTxtBlock1 = string.Format(UIInterations.GetCommonText, 싥쌟);
+                    sensexCloseChange *= -1;
+                    ChangeInValueTxtBlock1 = string.Format(UIInterations.GetCommonText, sensexCloseChange);
                 }
             }
             else
@@ -265,40 +265,40 @@ public sealed partial class MainWindowVM : BaseViewModel, INotifyPropertyChanged
         {
             if (IndexCloseMemory.iniIdxClosePriceDict[RoleInformationDetails.GETInstance.BankexTokenNo].IndicatorPrevClose == 1)
             {
-                싥쌍 = (Convert.ToDouble(IndexCloseMemory.iniIdxClosePriceDict[RoleInformationDetails.GETInstance.BankexTokenNo].IndicativeClose) / Math.Pow(10, 2));
+                bankexIndicativeClose = (Convert.ToDouble(IndexCloseMemory.iniIdxClosePriceDict[RoleInformationDetails.GETInstance.BankexTokenNo].IndicativeClose) / Math.Pow(10, 2));
             }
             else
             {
-                싥쌍 = 0;
+                bankexIndicativeClose = 0;
             }
 
             // Unlike the index-code-1 branch, a tick previous close is used here when
             // IndicatorPrevClose is 1, and the INI value is used otherwise.
             if (IndexCloseMemory.iniIdxClosePriceDict[RoleInformationDetails.GETInstance.BankexTokenNo].IndicatorPrevClose == 1)
             {
-                싥스 = Convert.ToDouble(obj.PreviousIndexClose / Math.Pow(10, 2));
+                bankexPreviousClose = Convert.ToDouble(obj.PreviousIndexClose / Math.Pow(10, 2));
             }
             else
             {
-                싥스 = FindClosePriceFromINI(IndexCloseMemory.iniIdxClosePriceDict[RoleInformationDetails.GETInstance.BankexTokenNo].IndexCode);
+                bankexPreviousClose = FindClosePriceFromINI(IndexCloseMemory.iniIdxClosePriceDict[RoleInformationDetails.GETInstance.BankexTokenNo].IndexCode);
             }
             // Only the close change is computed for this index. No current value or live change is
             // set here.
-            if (싥쌍 != 0)
+            if (bankexIndicativeClose != 0)
             {
-                if (싥스 != 0)
+                if (bankexPreviousClose != 0)
                 {
-                    싥싌 = 싥쌍 - 싥스;
+                    bankexCloseChange = bankexIndicativeClose - bankexPreviousClose;
                 }
                 else
-                    싥싌 = 0;
+                    bankexCloseChange = 0;
             }
             else
             {
-                싥싌 = 0;
+                bankexCloseChange = 0;
             }
-            if (싥쌍 != 0)
-                CurrentBankexCloseTxtBlock = string.Format(UIInterations.GetCommonText, 싥쌍);
+            if (bankexIndicativeClose != 0)
+                CurrentBankexCloseTxtBlock = string.Format(UIInterations.GetCommonText, bankexIndicativeClose);
             else
             {
                 CurrentBankexCloseTxtBlock = UIInterations.GetNullValue;
@@ -306,21 +306,21 @@ public sealed partial class MainWindowVM : BaseViewModel, INotifyPropertyChanged
             }
 
 
-            if (싥쌍 != 0)
+            if (bankexIndicativeClose != 0)
             {
-                if (싥싌 >= 0)
+                if (bankexCloseChange >= 0)
                 {
                     if (mwindow != null)
                         synchronizationContext.Send(o => { mwindow.BANKEXINDICATIVECLOSETB.Foreground = UIInterations.GetWhiteForGroundColor; }, null);
-                    ChangeInValueTxtBlock2 = string.Format(UIInterations.GetCommonText, 싥싌);
+                    ChangeInValueTxtBlock2 = string.Format(UIInterations.GetCommonText, bankexCloseChange);
                 }
                 else
                 {
 
                     if (mwindow != null)
                         synchronizationContext.Send(o => { mwindow.BANKEXINDICATIVECLOSETB.Foreground = UIInterations.GetRedFontColor; }, null);
-                    싥싌 *= -1;
-                    ChangeInValueTxtBlock2 = string.Format(UIInterations.GetCommonText, 싥싌);
+                    bankexCloseChange *= -1;
+                    ChangeInValueTxtBlock2 = string.Format(UIInterations.GetCommonText, bankexCloseChange);
                 }
             }
             else

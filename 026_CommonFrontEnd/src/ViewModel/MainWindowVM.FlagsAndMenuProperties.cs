@@ -165,25 +165,25 @@ namespace CommonFrontEnd.ViewModel
         {
             add
             {
-                EventHandler eventBcastUpdateVarRecieved = this.쌣싣;
+                EventHandler eventBcastUpdateVarRecieved = this._bcastUpdateVarRecieved;
                 EventHandler eventBcastUpdateVarRecieved2;
                 do
                 {
                     eventBcastUpdateVarRecieved2 = eventBcastUpdateVarRecieved;
                     EventHandler value2 = (EventHandler)Delegate.Combine(eventBcastUpdateVarRecieved2, value);
-                    eventBcastUpdateVarRecieved = System.Threading.Interlocked.CompareExchange<EventHandler>(ref this.쌣싣, value2, eventBcastUpdateVarRecieved2);
+                    eventBcastUpdateVarRecieved = System.Threading.Interlocked.CompareExchange<EventHandler>(ref this._bcastUpdateVarRecieved, value2, eventBcastUpdateVarRecieved2);
                 }
                 while (eventBcastUpdateVarRecieved != eventBcastUpdateVarRecieved2);
             }
             remove
             {
-                EventHandler eventBcastUpdateVarRecieved = this.쌣싣;
+                EventHandler eventBcastUpdateVarRecieved = this._bcastUpdateVarRecieved;
                 EventHandler eventBcastUpdateVarRecieved2;
                 do
                 {
                     eventBcastUpdateVarRecieved2 = eventBcastUpdateVarRecieved;
                     EventHandler value2 = (EventHandler)Delegate.Remove(eventBcastUpdateVarRecieved2, value);
-                    eventBcastUpdateVarRecieved = System.Threading.Interlocked.CompareExchange<EventHandler>(ref this.쌣싣, value2, eventBcastUpdateVarRecieved2);
+                    eventBcastUpdateVarRecieved = System.Threading.Interlocked.CompareExchange<EventHandler>(ref this._bcastUpdateVarRecieved, value2, eventBcastUpdateVarRecieved2);
                 }
                 while (eventBcastUpdateVarRecieved != eventBcastUpdateVarRecieved2);
             }
@@ -192,25 +192,25 @@ namespace CommonFrontEnd.ViewModel
         {
             add
             {
-                EventHandler eventBcastUpdateOIRecieved = this.쌣싈;
+                EventHandler eventBcastUpdateOIRecieved = this._bcastUpdateOIRecieved;
                 EventHandler eventBcastUpdateOIRecieved2;
                 do
                 {
                     eventBcastUpdateOIRecieved2 = eventBcastUpdateOIRecieved;
                     EventHandler value2 = (EventHandler)Delegate.Combine(eventBcastUpdateOIRecieved2, value);
-                    eventBcastUpdateOIRecieved = System.Threading.Interlocked.CompareExchange<EventHandler>(ref this.쌣싈, value2, eventBcastUpdateOIRecieved2);
+                    eventBcastUpdateOIRecieved = System.Threading.Interlocked.CompareExchange<EventHandler>(ref this._bcastUpdateOIRecieved, value2, eventBcastUpdateOIRecieved2);
                 }
                 while (eventBcastUpdateOIRecieved != eventBcastUpdateOIRecieved2);
             }
             remove
             {
-                EventHandler eventBcastUpdateOIRecieved = this.쌣싈;
+                EventHandler eventBcastUpdateOIRecieved = this._bcastUpdateOIRecieved;
                 EventHandler eventBcastUpdateOIRecieved2;
                 do
                 {
                     eventBcastUpdateOIRecieved2 = eventBcastUpdateOIRecieved;
                     EventHandler value2 = (EventHandler)Delegate.Remove(eventBcastUpdateOIRecieved2, value);
-                    eventBcastUpdateOIRecieved = System.Threading.Interlocked.CompareExchange<EventHandler>(ref this.쌣싈, value2, eventBcastUpdateOIRecieved2);
+                    eventBcastUpdateOIRecieved = System.Threading.Interlocked.CompareExchange<EventHandler>(ref this._bcastUpdateOIRecieved, value2, eventBcastUpdateOIRecieved2);
                 }
                 while (eventBcastUpdateOIRecieved != eventBcastUpdateOIRecieved2);
             }
@@ -236,25 +236,25 @@ namespace CommonFrontEnd.ViewModel
         {
             add
             {
-                EventHandler<System.ComponentModel.PropertyChangedEventArgs> eventHandler = 쌣싎;
+                EventHandler<System.ComponentModel.PropertyChangedEventArgs> eventHandler = _staticPropertyChanged;
                 EventHandler<System.ComponentModel.PropertyChangedEventArgs> eventHandler2;
                 do
                 {
                     eventHandler2 = eventHandler;
                     System.EventHandler<System.ComponentModel.PropertyChangedEventArgs> value2 = (EventHandler<System.ComponentModel.PropertyChangedEventArgs>)Delegate.Combine(eventHandler2, value);
-                    eventHandler = System.Threading.Interlocked.CompareExchange<EventHandler<System.ComponentModel.PropertyChangedEventArgs>>(ref 쌣싎, value2, eventHandler2);
+                    eventHandler = System.Threading.Interlocked.CompareExchange<EventHandler<System.ComponentModel.PropertyChangedEventArgs>>(ref _staticPropertyChanged, value2, eventHandler2);
                 }
                 while (eventHandler != eventHandler2);
             }
             remove
             {
-                EventHandler<System.ComponentModel.PropertyChangedEventArgs> eventHandler = 쌣싎;
+                EventHandler<System.ComponentModel.PropertyChangedEventArgs> eventHandler = _staticPropertyChanged;
                 EventHandler<System.ComponentModel.PropertyChangedEventArgs> eventHandler2;
                 do
                 {
                     eventHandler2 = eventHandler;
                     System.EventHandler<System.ComponentModel.PropertyChangedEventArgs> value2 = (EventHandler<System.ComponentModel.PropertyChangedEventArgs>)Delegate.Remove(eventHandler2, value);
-                    eventHandler = System.Threading.Interlocked.CompareExchange<EventHandler<System.ComponentModel.PropertyChangedEventArgs>>(ref 쌣싎, value2, eventHandler2);
+                    eventHandler = System.Threading.Interlocked.CompareExchange<EventHandler<System.ComponentModel.PropertyChangedEventArgs>>(ref _staticPropertyChanged, value2, eventHandler2);
                 }
                 while (eventHandler != eventHandler2);
             }
@@ -264,25 +264,25 @@ namespace CommonFrontEnd.ViewModel
         {
             add
             {
-                PropertyChangedEventHandler propertyChangedEventHandler = this.쌣싰;
+                PropertyChangedEventHandler propertyChangedEventHandler = this._propertyChanged;
                 PropertyChangedEventHandler propertyChangedEventHandler2;
                 do
                 {
                     propertyChangedEventHandler2 = propertyChangedEventHandler;
                     PropertyChangedEventHandler value2 = (PropertyChangedEventHandler)Delegate.Combine(propertyChangedEventHandler2, value);
-                    propertyChangedEventHandler = System.Threading.Interlocked.CompareExchange<PropertyChangedEventHandler>(ref this.쌣싰, value2, propertyChangedEventHandler2);
+                    propertyChangedEventHandler = System.Threading.Interlocked.CompareExchange<PropertyChangedEventHandler>(ref this._propertyChanged, value2, propertyChangedEventHandler2);
                 }
                 while (propertyChangedEventHandler != propertyChangedEventHandler2);
             }
             remove
             {
-                PropertyChangedEventHandler propertyChangedEventHandler = this.쌣싰;
+                PropertyChangedEventHandler propertyChangedEventHandler = this._propertyChanged;
                 PropertyChangedEventHandler propertyChangedEventHandler2;
                 do
                 {
                     propertyChangedEventHandler2 = propertyChangedEventHandler;
                     PropertyChangedEventHandler value2 = (PropertyChangedEventHandler)Delegate.Remove(propertyChangedEventHandler2, value);
-                    propertyChangedEventHandler = System.Threading.Interlocked.CompareExchange<PropertyChangedEventHandler>(ref this.쌣싰, value2, propertyChangedEventHandler2);
+                    propertyChangedEventHandler = System.Threading.Interlocked.CompareExchange<PropertyChangedEventHandler>(ref this._propertyChanged, value2, propertyChangedEventHandler2);
                 }
                 while (propertyChangedEventHandler != propertyChangedEventHandler2);
             }
@@ -295,7 +295,7 @@ namespace CommonFrontEnd.ViewModel
         /// </summary>
         private static void OnStaticPropertyChanged(string propertyName)
         {
-            쌣싎(null, new System.ComponentModel.PropertyChangedEventArgs(propertyName));
+            _staticPropertyChanged(null, new System.ComponentModel.PropertyChangedEventArgs(propertyName));
         }
 
         public static string MenuVisibility_Expander
@@ -703,10 +703,10 @@ namespace CommonFrontEnd.ViewModel
                     CA_Win.Show();
                     // Column profiling is reapplied once on reuse when the flag is set, and the
                     // flag is then cleared so later openings skip it.
-                    if (싥쌓)
+                    if (reapplyCorporateActionColumnProfiling)
                     {
                         CommonFrontEnd.ViewModel.CorporateAction.CorporateActionVM.GetInstance.SetColumnProfiling();
-                        싥쌓 = false;
+                        reapplyCorporateActionColumnProfiling = false;
                     }
                 }
                 else

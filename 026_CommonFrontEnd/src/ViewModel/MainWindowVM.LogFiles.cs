@@ -423,13 +423,13 @@ namespace CommonFrontEnd.ViewModel
                             }
                             TradeFilepath = TradeFolder.ToString() + TradeFileName;
                             // The header line is written only when the file is new, so a restart
-                            // during the same day appends without a second header. 싥싾 records that
+                            // during the same day appends without a second header. tradeFileHeaderWritten records that
                             // this happened and stays true for the rest of the run.
                             if (!File.Exists(TradeFilepath))
                             {
                                 싥싹 = new StreamWriter(TradeFilepath, true);
 								싥싹.WriteLine(b.wn.싇쌂());
-                               싥싾 = true;
+                               tradeFileHeaderWritten = true;
                             }
                             else
                             {
@@ -452,7 +452,7 @@ namespace CommonFrontEnd.ViewModel
                         // created in this run. WriteLine(NewLine) emits two line breaks.
                         if (cmodel.MessageType == 1131)
                         {
-                            if (!싥싾)
+                            if (!tradeFileHeaderWritten)
                             {
                                 싥싹.WriteLine(싥싹.NewLine);
                             }

@@ -70,16 +70,16 @@ namespace CommonFrontEnd.ViewModel
         /// <summary>The key the saved passwords are shifted by (the same key the other password reads use).</summary>
         private static readonly int 쌣싿 = 10;
 
-        private static EventHandler<PropertyChangedEventArgs> 쌣싎;
-        private EventHandler 쌣싣;
-        private EventHandler 쌣싈;
-        private PropertyChangedEventHandler 쌣싰;
+        private static EventHandler<PropertyChangedEventArgs> _staticPropertyChanged;
+        private EventHandler _bcastUpdateVarRecieved;
+        private EventHandler _bcastUpdateOIRecieved;
+        private PropertyChangedEventHandler _propertyChanged;
 
         // The indices shown in the black window: SENSEX and BANKEX values, closes and changes,
         // and the 20-second bands their ticks fall in.
-        private static Model.IdicesDetailsMain 싥습;
-        private static double 싥슷, 싥쌌, 싥싼, 싥슸, 싥쌟, 싥쌍, 싥스, 싥싌;
-        private static bool 싥싑, 싥싒, 싥싢, 싥쌖, 싥싓, 싥쌓, 싥싾, 싥쌐, 싥싄;
+        private static Model.IdicesDetailsMain blackWindowTick;
+        private static double sensexValue, sensexIndicativeClose, sensexPreviousClose, sensexChange, sensexCloseChange, bankexIndicativeClose, bankexPreviousClose, bankexCloseChange;
+        private static bool blackWindowCycleArmed, firstBandDue, secondBandDue, thirdBandDue, 싥싓, reapplyCorporateActionColumnProfiling, tradeFileHeaderWritten, 싥쌐, 싥싄;
 
         // The writers of the trade and message logs.
         private static StreamWriter 싥쌑, 싥싫, 싥싹, 싥십, 싥슰, sw;

@@ -470,8 +470,8 @@ namespace CommonFrontEnd.ViewModel.Institution
                             // with the data and passed to the error check.
                             for (int i = 0; i <= lines.Length - 1; i++)
                             {
-                                슩쌎 = lines[i].Split(',');
-                                BatchOrderQueue.Add(슩쌎);
+                                batchLineFields = lines[i].Split(',');
+                                BatchOrderQueue.Add(batchLineFields);
                             }
 
                             int totalCount = BatchOrderQueue.Count;
@@ -559,8 +559,8 @@ namespace CommonFrontEnd.ViewModel.Institution
                 // Starts at 1 to skip the header line.
                 for (int i = 1; i <= lines.Length - 1; i++)
                 {
-                    슩쌎 = lines[i].Split(',');
-                    BatchOrderQueue.Add(슩쌎);
+                    batchLineFields = lines[i].Split(',');
+                    BatchOrderQueue.Add(batchLineFields);
                 }
 
                 int totalCount = BatchOrderQueue.Count;

@@ -34,7 +34,7 @@ namespace CommonFrontEnd.ViewModel.Institution
         private string str_scripType;
 
         // One line of a batch file, queued in BatchOrderQueue.
-        private string[] 슩쌎;
+        private string[] batchLineFields;
 
         // The allocation report file being written.
         private FileStream allocationReportStream;
@@ -44,7 +44,7 @@ namespace CommonFrontEnd.ViewModel.Institution
         private Dictionary<int, List<int>> 쌔슺;
         private Dictionary<int, List<int>> 쌔싊;
 
-        private INSTAuthenticationProcessor 쌔싙;
+        private INSTAuthenticationProcessor instAuthenticationProcessor;
 
         // The side codes of an instruction (Order.BuySellFlag), the exchange name and the price
         // texts of the last traded price checks.

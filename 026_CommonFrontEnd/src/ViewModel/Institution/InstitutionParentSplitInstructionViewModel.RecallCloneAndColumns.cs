@@ -46,11 +46,11 @@ namespace CommonFrontEnd.ViewModel.Institution
                         AutoRecallSelectedSplitInstruction.UpdatedMemberBy = INSTSharedMemory.GETInstance.InstId;
                         AutoRecallSelectedSplitInstruction.UpdatedTraderBy = INSTSharedMemory.GETInstance.DealerId;
                         // The processor is created on first use and reused for later recalls.
-                        if (쌔싙 == null)
+                        if (instAuthenticationProcessor == null)
                         {
-                            쌔싙 = new INSTAuthenticationProcessor();
+                            instAuthenticationProcessor = new INSTAuthenticationProcessor();
                         }
-                        쌔싙.ProcessInstitueSplitInstructionRequest(AutoRecallSelectedSplitInstruction);
+                        instAuthenticationProcessor.ProcessInstitueSplitInstructionRequest(AutoRecallSelectedSplitInstruction);
                     }
                 }
 

@@ -193,11 +193,11 @@ namespace CommonFrontEnd.ViewModel.Institution
                         SelectedSplitInstruction.UpdatedTraderBy = EstablishConnection.GETInstance.DealerId;
                         // The processor is created on first use and reused after that.
                         // GenerateDeleteRequest shares the same field.
-                        if (쌔싙 == null)
+                        if (instAuthenticationProcessor == null)
                         {
-                            쌔싙 = new INSTAuthenticationProcessor();
+                            instAuthenticationProcessor = new INSTAuthenticationProcessor();
                         }
-                        쌔싙.ProcessInstitueSplitInstructionRequest(SelectedSplitInstruction);
+                        instAuthenticationProcessor.ProcessInstitueSplitInstructionRequest(SelectedSplitInstruction);
                     }
                     else
                     {
@@ -307,11 +307,11 @@ namespace CommonFrontEnd.ViewModel.Institution
                 // SplitAUD is set to Delete right before the send, which is the opposite of the
                 // Recall value set in RecallSplitInstruction.
                 EstablishConnection.SplitAUD = Constants.Delete;
-                if (쌔싙 == null)
+                if (instAuthenticationProcessor == null)
                 {
-                    쌔싙 = new INSTAuthenticationProcessor();
+                    instAuthenticationProcessor = new INSTAuthenticationProcessor();
                 }
-                쌔싙.ProcessInstitueSplitInstructionRequest(selectedSplitInstruction);
+                instAuthenticationProcessor.ProcessInstitueSplitInstructionRequest(selectedSplitInstruction);
             }
         }
         /// <summary>

@@ -471,7 +471,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                 GetParentData();
                 IsUpdateSplitInstruction = false;
 
-                쌘싙 = false;
+                isParentFullyTraded = false;
                 ReplyMessage = string.Empty;
 
                 // Create mode applies only while the placeholder entry added first by
@@ -498,7 +498,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                             // The parent counts as fully traded only when its whole quantity has
                             // traded; this flag makes the split unusable and later raises the
                             // fully traded reply message.
-                            쌘싙 = Convert.ToInt64(ParentQuantity) == model.TradedQuantity;
+                            isParentFullyTraded = Convert.ToInt64(ParentQuantity) == model.TradedQuantity;
                             ParentPendingQuantity = model.PendingQuantity;
                             MarketWatch_ScripChanged(new ScripDetails() { ScriptCode_ZalvitroToken_NseToken = Convert.ToInt32(model.ScripCode) });
 
@@ -547,7 +547,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                                 }
                             }
 
-                            if(쌘싙)
+                            if(isParentFullyTraded)
                             {
                                 ReplyMessage = Resources.SplitFullyTradedError;
                             }

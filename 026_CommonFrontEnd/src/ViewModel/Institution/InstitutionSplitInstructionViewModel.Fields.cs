@@ -19,19 +19,19 @@ namespace CommonFrontEnd.ViewModel.Institution
         private readonly string 쌘쌕 = "쌘쌕";
 
         // An account made of digits only.
-        private static readonly Regex 쌘슮 = new Regex("^[0-9]+$");
+        private static readonly Regex digitsOnlyRegex = new Regex("^[0-9]+$");
 
         // The chosen parent's quantity is all traded.
-        private bool 쌘싙;
+        private bool isParentFullyTraded;
 
         // The split quantity before a modification.
         private long 쌘쌞;
 
         // The instructions being sent (ETI 4031 and 4032).
-        private ParentInstructionModel 쌘슨;
-        private MainInstructionModel 쌘쌃;
+        private ParentInstructionModel parentInstructionRequest;
+        private MainInstructionModel splitInstructionRequest;
 
-        private INSTAuthenticationProcessor 슩쌋;
+        private INSTAuthenticationProcessor instAuthenticationProcessor;
 
         // The session, read as AppData.
         private static MarketWatch.Shared.SessionData AppData => MarketWatch.Shared.SessionData.GETInstance;

@@ -430,9 +430,9 @@ namespace CommonFrontEnd.ViewModel.Institution
         {
             // The processor is created lazily on first use, and after that it is reused for every
             // send.
-            if (슩쌋 == null)
+            if (instAuthenticationProcessor == null)
             {
-                슩쌋 = new INSTAuthenticationProcessor();
+                instAuthenticationProcessor = new INSTAuthenticationProcessor();
             }
             #region UpdateParenPendingQty
             // The parent's pending quantity is reduced here, before the request goes out, so the
@@ -463,7 +463,7 @@ namespace CommonFrontEnd.ViewModel.Institution
             {
                 QuickSplitParentInstVM.GetInstance.ParentQuickSplitEnable = false;
             }
-            슩쌋.ProcessInstitueSplitInstructionRequest(objSplitModel);// msgType 4032
+            instAuthenticationProcessor.ProcessInstitueSplitInstructionRequest(objSplitModel);// msgType 4032
         }
 
         /// <summary>
@@ -473,9 +473,9 @@ namespace CommonFrontEnd.ViewModel.Institution
         public void SendETI4031(ParentInstructionModel objParentModel, string audFlag)
         {
 
-            if (슩쌋 == null)
+            if (instAuthenticationProcessor == null)
             {
-                슩쌋 = new INSTAuthenticationProcessor();
+                instAuthenticationProcessor = new INSTAuthenticationProcessor();
             }
             IsSplitInstructionSubmited = false;
             // Disable Quick split
@@ -483,7 +483,7 @@ namespace CommonFrontEnd.ViewModel.Institution
             {
                 QuickSplitParentInstVM.GetInstance.ParentQuickSplitEnable = false;
             }
-            슩쌋.ProcessInstitueParentInstructionRequest(objParentModel, audFlag, false);
+            instAuthenticationProcessor.ProcessInstitueParentInstructionRequest(objParentModel, audFlag, false);
 
         }
 

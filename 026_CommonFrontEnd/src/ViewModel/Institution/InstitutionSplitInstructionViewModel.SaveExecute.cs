@@ -340,7 +340,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                             return;
                         }
 
-                        else if (쌘슮.IsMatch(Account) && !(Convert.ToInt64(Account) > 0))
+                        else if (digitsOnlyRegex.IsMatch(Account) && !(Convert.ToInt64(Account) > 0))
                         {
                             ReplyMessage = b.wn.싵슺();
                             InstitutionSplitInstructionViewModel.institutionSplitInstructionView?.txtAccount.Focus();
@@ -505,18 +505,18 @@ namespace CommonFrontEnd.ViewModel.Institution
 
                         if (this.IsCreateSplitInstruction)
                         {
-                            this.쌘슨 = 
+                            this.parentInstructionRequest = 
                             new Model.Institution.ParentInstructionModel();
 
-                            this.쌘슨 = CreateParentInstructionModel();
+                            this.parentInstructionRequest = CreateParentInstructionModel();
                             if (isNEW == b.wn.싁쌉())
                             {
-                                쌘슨.ParentInstructionID = ParentInstructionID;
-                                this.쌘슨.Quantity = SplitQuantity;
+                                parentInstructionRequest.ParentInstructionID = ParentInstructionID;
+                                this.parentInstructionRequest.Quantity = SplitQuantity;
                             }
                             // The built models are parked in MemoryManager before sending,
                             // presumably so the reply handler can find them.
-                            SharedMemories.MemoryManager.DummyParentInstructionModel = this.쌘슨;
+                            SharedMemories.MemoryManager.DummyParentInstructionModel = this.parentInstructionRequest;
                         }
 
                         if (isNEW == b.wn.싁쌉() || (isNEW == b.wn.싧슦() && SelectedSplitInstructionId > 0))
@@ -545,14 +545,14 @@ Model.Institution.InstructionStatus.FE.ToString() &&
                             }
                         }
 
-                        this.쌘쌃 =
+                        this.splitInstructionRequest =
                             new Model.Institution.MainInstructionModel();
 
-                        this.쌘쌃 = CreateSplitInstructionModel();
+                        this.splitInstructionRequest = CreateSplitInstructionModel();
 
                         // A null split model means CreateSplitInstructionModel refused the input,
                         // so nothing is sent.
-                        if (쌘쌃 == null)
+                        if (splitInstructionRequest == null)
                             return;
 
                         if (슥.싱.GETInstance.Role?.ToLower() != Common.Enumerations.Role.Trader.ToString().ToLower())
@@ -581,30 +581,30 @@ Model.Institution.InstructionStatus.FE.ToString() &&
                         // other scrip is looked up as NSE NEquity.
                         if (SharedMemories.MasterSharedMemory.objMastertxtDictBaseZALVITRO.ContainsKey(Convert.ToInt32(this._scripCode)))
                         {
-                            this.쌘쌃.ISIN = CommonFrontEnd.Common.CommonFunctions.GetISIN(Convert.ToInt64(this._scripCode), Common.Enumerations.Exchange.ZALVITRO.ToString(), Common.Enumerations.Segment.Equity.ToString());
+                            this.splitInstructionRequest.ISIN = CommonFrontEnd.Common.CommonFunctions.GetISIN(Convert.ToInt64(this._scripCode), Common.Enumerations.Exchange.ZALVITRO.ToString(), Common.Enumerations.Segment.Equity.ToString());
                         }
                         else
                         {
-                            this.쌘쌃.ISIN = CommonFrontEnd.Common.CommonFunctions.GetISIN(Convert.ToInt64(this._scripCode), Common.Enumerations.Exchange.NSE.ToString(), Common.Enumerations.Segment.NEquity.ToString());
+                            this.splitInstructionRequest.ISIN = CommonFrontEnd.Common.CommonFunctions.GetISIN(Convert.ToInt64(this._scripCode), Common.Enumerations.Exchange.NSE.ToString(), Common.Enumerations.Segment.NEquity.ToString());
                         }
 
-                        this.쌘쌃.InternalRemarksForSplit = this.InternalRemarksForSplit;
+                        this.splitInstructionRequest.InternalRemarksForSplit = this.InternalRemarksForSplit;
 
                         if (!슥.싱.GETInstance.IsInstTerminal)
                         {
                             // Only non-terminal desks send the quantity change. On a terminal,
                             // instforline stays 0.
-                            this.쌘쌃.AcceptedQuantity = instforline;
+                            this.splitInstructionRequest.AcceptedQuantity = instforline;
                         }
 
-                        SharedMemories.MemoryManager.DummySplitInstructionModel = this.쌘쌃;
+                        SharedMemories.MemoryManager.DummySplitInstructionModel = this.splitInstructionRequest;
 
                         // Creation sends the parent model, since 4031 creates the parent and split
                         // together. A modification sends only the split model.
                         if (IsCreateSplitInstruction)
-                            SendETI4031(쌘슨, isNEW);
+                            SendETI4031(parentInstructionRequest, isNEW);
                         else
-                            SendETI4032(쌘쌃);
+                            SendETI4032(splitInstructionRequest);
 
                     }
                     else

@@ -105,7 +105,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                             memberData.ExceededLimitResp = 1;
                             // The same model object is resent, not a copy. The reply to the resend
                             // comes back through this method again.
-                            (슩쌋 ?? (슩쌋 = new Processor.INST.INSTAuthenticationProcessor())).ProcessInstitueSplitInstructionRequest(memberData);
+                            (instAuthenticationProcessor ?? (instAuthenticationProcessor = new Processor.INST.INSTAuthenticationProcessor())).ProcessInstitueSplitInstructionRequest(memberData);
                         }
                         else if (SplitAUD != OnlineMarketWatch.SplitActionRecall)
                         {
@@ -135,7 +135,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                         if (result == MessageBoxResult.Yes)
                         {
                             id.ExceededLimitResp = ResendRequest;
-                            (슩쌋 ?? (슩쌋 = new Processor.INST.INSTAuthenticationProcessor())).ProcessInstitueSplitInstructionRequest(id);
+                            (instAuthenticationProcessor ?? (instAuthenticationProcessor = new Processor.INST.INSTAuthenticationProcessor())).ProcessInstitueSplitInstructionRequest(id);
                         }
                         else
                         {

@@ -356,7 +356,7 @@ namespace CommonFrontEnd.ViewModel.Order
                 // with that instruction.
                 if (chkSplitOrder)
                 {
-                    objNormalOrderModel.SplitID = 싢싔;
+                    objNormalOrderModel.SplitID = splitInstructionId;
                     objNormalOrderModel.isInstOrder = true;
 
                     errorMessage = string.Empty;

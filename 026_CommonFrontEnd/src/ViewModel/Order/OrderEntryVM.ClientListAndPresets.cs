@@ -198,7 +198,7 @@ namespace CommonFrontEnd.ViewModel.Order
                 RetTypeSelected = instruction.Retention.ToString();
                 SplitId = instruction.SplitInstructionID;
                 // The split instruction id is written to both fields, so they must stay in step.
-                싢싔 = instruction.SplitInstructionID;
+                splitInstructionId = instruction.SplitInstructionID;
                 rate = instruction.ConditionPrice;
             }
         internal void 슥(long scripCode, CommonFrontEnd.Model.Trade.ScripWiseDetailPositionModel position)
@@ -505,21 +505,21 @@ namespace CommonFrontEnd.ViewModel.Order
                     // The digit count starts the timer on the first digit only. Later digits add
                     // to the same buffer until the timer handler clears both the buffer and the
                     // count.
-                    쌖쌚++;
-                    if (쌖쌚 == 1)
+                    typedDigitCount++;
+                    if (typedDigitCount == 1)
                     {
-                        쌖시.Enabled = true;
+                        typingTimer.Enabled = true;
                     }
-                    쌖싿 += args.Text;
+                    typedScripCode += args.Text;
 
-                    if (ScripSelectedSegment.ToUpper() == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Equity.ToString().ToUpper() && !String.IsNullOrEmpty(쌖싿))
+                    if (ScripSelectedSegment.ToUpper() == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Equity.ToString().ToUpper() && !String.IsNullOrEmpty(typedScripCode))
                     {
-                        if (쌖싿.Length > 0)
+                        if (typedScripCode.Length > 0)
                         {
-                            if (쌖싿.Length < 6)
-                                쌖쌜 = Convert.ToInt64(쌖싿.Trim()) + 500000; //when length is less then 6 then 5lacs will be added to scrip code
+                            if (typedScripCode.Length < 6)
+                                typedScripCodeNumber = Convert.ToInt64(typedScripCode.Trim()) + 500000; //when length is less then 6 then 5lacs will be added to scrip code
                             else
-                                쌖쌜 = Convert.ToInt64(쌖싿.Trim());
+                                typedScripCodeNumber = Convert.ToInt64(typedScripCode.Trim());
                             // The keystroke is marked handled before the lookup, so the digit
                             // never reaches the text box even when no scrip matches. The box
                             // changes only through ScripSelectedCode.
@@ -527,9 +527,9 @@ namespace CommonFrontEnd.ViewModel.Order
 
                             // The selection changes only when the expanded code is in
                             // ScripCodeLst. An unknown code leaves the current scrip as it is.
-                            if (ScripCodeLst.Contains(쌖쌜))
+                            if (ScripCodeLst.Contains(typedScripCodeNumber))
                             {
-                                int index = ScripCodeLst.IndexOf(쌖쌜);
+                                int index = ScripCodeLst.IndexOf(typedScripCodeNumber);
                                 if (index != -1)
                                     ScripSelectedCode = ScripCodeLst[index];
                             }
@@ -541,7 +541,7 @@ namespace CommonFrontEnd.ViewModel.Order
                     // A non-numeric key clears only the typed code. The digit count and the timer
                     // keep running, so the timer is not started again until its handler resets the
                     // count.
-                    쌖싿 = string.Empty;     //For reset the timer and start from beginning
+                    typedScripCode = string.Empty;     //For reset the timer and start from beginning
                 }
             }
         }
@@ -563,8 +563,8 @@ namespace CommonFrontEnd.ViewModel.Order
         private void OnTypingTimerElapsed(Object source, ElapsedEventArgs e)
         {
             ((Timer)source).Enabled = false;  //To Disable the timer
-            쌖싿 = string.Empty;         //To Reset the scrip code
-            쌖쌚 = 0;            //To Reset the count
+            typedScripCode = string.Empty;         //To Reset the scrip code
+            typedDigitCount = 0;            //To Reset the count
         }
         /// <summary>
         /// Function handling the scripgroup blocking.

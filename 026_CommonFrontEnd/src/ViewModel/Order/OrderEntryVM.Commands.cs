@@ -88,7 +88,7 @@ namespace CommonFrontEnd.ViewModel.Order
         private string _revealedQtyLot;
         private string _totalQtyLot;
         private int _width;
-        private long 쌖쌜;
+        private long typedScripCodeNumber;
         internal string _buySellInd;
         private System.ComponentModel.BindingList<string> _scripSegmentLst;
         private System.Collections.Generic.List<string> _exchange;

@@ -331,7 +331,7 @@ namespace CommonFrontEnd.ViewModel.Order
                     ErrorMsg = errorMessage;
                     return;
                 }
-                // Split orders must match the instruction chosen in 싢싔. The indexer throws if that
+                // Split orders must match the instruction chosen in splitInstructionId. The indexer throws if that
                 // split ID is not in InstructionMemory.
                 if (chkSplitOrder)
                 {
@@ -344,7 +344,7 @@ namespace CommonFrontEnd.ViewModel.Order
                     primBuy = obj.listBestFive[0].BuyRateL;
                     primSell = obj.listBestFive[0].SellRateL;
 
-                    objOrderModel.SplitID = 싢싔;
+                    objOrderModel.SplitID = splitInstructionId;
                     objOrderModel.isInstOrder = true;
                     errorMessage = string.Empty;
                     if (CommonFrontEnd.ViewModel.MainWindowVM.GetInstance.InstructionMemory[objOrderModel.SplitID].BuyOrSell != buysell)

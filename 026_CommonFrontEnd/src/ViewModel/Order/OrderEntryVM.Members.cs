@@ -108,7 +108,7 @@ namespace CommonFrontEnd.ViewModel.Order
         private bool mCircuitBreaker;
         private static NormalOrderEntry mWindow;
         private long num;
-        private int 싢싔;
+        private int splitInstructionId;
         private string Message_Category;
         private string Validate_Message;
         private bool 쌓쌛;
@@ -129,11 +129,11 @@ namespace CommonFrontEnd.ViewModel.Order
         private bool 쌖싮;
         private bool _btnOCOLimitEnability;
         private string 쌖싴;
-        private string 쌖싿;
+        private string typedScripCode;
         private static NormalOrderEntry orderEntryWindow;
         private int _maxDropDownHeightType;
         private int _splitId;
-        private int 쌖쌚;
+        private int typedDigitCount;
         private bool _chkBOWOrder;
 
         private string _appendedChar;

@@ -22,12 +22,12 @@ namespace CommonFrontEnd.ViewModel.Order
     partial class OrderEntryVM
     {
         private readonly System.Timers.Timer TimerCombo = new System.Timers.Timer(1000) { AutoReset = false };
-        private readonly System.Timers.Timer 쌖시 = new System.Timers.Timer(1000) { AutoReset = false };
+        private readonly System.Timers.Timer typingTimer = new System.Timers.Timer(1000) { AutoReset = false };
 
         public OrderEntryVM()
         {
             TimerCombo.Elapsed += TimerCombo_Elapsed;
-            쌖시.Elapsed += OnTypingTimerElapsed;
+            typingTimer.Elapsed += OnTypingTimerElapsed;
             Clienttypelst = new ObservableCollection<string>();
             RetType = Enum.GetNames(typeof(Enumerations.Order.RetType)).ToList();
             ScripCodeList = new ObservableCollection<long>();

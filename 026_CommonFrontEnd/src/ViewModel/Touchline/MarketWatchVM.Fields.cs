@@ -23,7 +23,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
         private bool 싈쌞;
         private TimeSpan lastSearchKeyTime;
         private string typedSearchText = string.Empty;
-        private static long 싈싪;
+        private static long selectedScripCode;
         private static readonly List<string> 싈슨 = new List<string>();
         private static bool 실슻;
         private MarketWatchModel 실쌋;

@@ -23,18 +23,18 @@ namespace CommonFrontEnd.ViewModel.Touchline
     {
         private bool _BtnProfileSave = true;
 
-        private PropertyChangedEventHandler 실싡;
+        private PropertyChangedEventHandler _propertyChanged;
 
         public event PropertyChangedEventHandler PropertyChanged
         {
-            add { 실싡 += value; }
-            remove { 실싡 -= value; }
+            add { _propertyChanged += value; }
+            remove { _propertyChanged -= value; }
         }
         public void NotifyPropertyChanged(string propertyName = "")
         {
             // The delegate is copied first so that a handler removed on another thread between the
             // check and the call cannot cause a null invocation.
-            PropertyChangedEventHandler handler = 실싡;
+            PropertyChangedEventHandler handler = _propertyChanged;
             if (handler != null) handler(this, new PropertyChangedEventArgs(propertyName));
         }
 

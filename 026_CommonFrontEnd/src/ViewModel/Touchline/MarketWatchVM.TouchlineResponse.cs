@@ -15,7 +15,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
         {
             try
             {
-                CommonFunctions.openInfo(싈싪);
+                CommonFunctions.openInfo(selectedScripCode);
             }
             catch (Exception ex)
             {

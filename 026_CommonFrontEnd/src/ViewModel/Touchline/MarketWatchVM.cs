@@ -373,7 +373,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
                     {
                         return;
                     }                       
-                    싈싪 = value.Scriptcode0;
+                    selectedScripCode = value.Scriptcode0;
                     // The global ID and code are set before the order windows are invoked, so
                     // handlers that read them see the new scrip.
                     world.GETInstance.SelectedTouchLineScripID = value.ScriptId0;
@@ -875,18 +875,18 @@ namespace CommonFrontEnd.ViewModel.Touchline
         /// WPF binds to static properties by looking for a static event with this name and
         /// signature. Renaming it or changing its type stops static bindings from updating.
         /// </summary>
-        private static EventHandler<PropertyChangedEventArgs> 실싉;
+        private static EventHandler<PropertyChangedEventArgs> _staticPropertyChanged;
 
         public static event EventHandler<PropertyChangedEventArgs> StaticPropertyChanged
         {
-            add { 실싉 += value; }
-            remove { 실싉 -= value; }
+            add { _staticPropertyChanged += value; }
+            remove { _staticPropertyChanged -= value; }
         }
         private static void NotifyStaticPropertyChanged(string strProperty)
         {
             // The sender is null because the changed property is static. The null-conditional call
             // makes it a no-op when nothing is subscribed.
-            실싉?.Invoke(null, new PropertyChangedEventArgs(strProperty));
+            _staticPropertyChanged?.Invoke(null, new PropertyChangedEventArgs(strProperty));
         }
         #endregion
     }

@@ -14,7 +14,7 @@ namespace CommonFrontEnd.ViewModel.Order
         /// <summary>Fills the window from an institutional order (INST client, EOD).</summary>
         public void SetOrderModel(OrderModel order)
         {
-            싟(order);
+            FillFromInstitutionalOrder(order);
         }
     }
 }

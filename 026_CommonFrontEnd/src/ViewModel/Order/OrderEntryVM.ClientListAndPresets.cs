@@ -18,7 +18,7 @@ namespace CommonFrontEnd.ViewModel.Order
         /// <summary>
         /// function to initialize client into client combbox.
         /// </summary>
-        public void 신()
+        public void FillClientList()
         {
 
             // && binds before ||, so NEquity always loads the BOW list whatever the checkbox says.
@@ -63,7 +63,7 @@ namespace CommonFrontEnd.ViewModel.Order
         /// </summary>
         /// <param name="scripCode"></param>
         /// <param name="segment"></param>
-        private bool 싟(string scripCode, string segment)
+        private bool SetGlobalScripCode(string scripCode, string segment)
         {
             
             // The method returns false for an empty code or a code that does not convert to long.
@@ -92,7 +92,7 @@ namespace CommonFrontEnd.ViewModel.Order
             return isSet;
             
         }
-        public void 슥(long scripCode, string orderKey)
+        public void FillFromOrderKey(long scripCode, string orderKey)
         {
             // If the order key is unknown, the form is left untouched.
             if (CommonFrontEnd.SharedMemories.MemoryManager.OrderDictionary.ContainsKey(orderKey))
@@ -164,7 +164,7 @@ namespace CommonFrontEnd.ViewModel.Order
         /// <param name="scripCode"></param>
         /// <param name="instruction"></param>
         /// <param name="exchange"></param>
-        public void 슥(string scripCode, CommonFrontEnd.Model.Institution.MainInstructionModel instruction, string exchange)
+        public void FillFromInstruction(string scripCode, CommonFrontEnd.Model.Institution.MainInstructionModel instruction, string exchange)
             {
                 int precision = CommonFrontEnd.SharedMemories.MasterSharedMemory.objScripMasterDictAll[Convert.ToInt32(scripCode)].Precision;
                 ScripSelectedSegment = CommonFrontEnd.Common.CommonFunctions.GetSegmentID(Convert.ToInt64(scripCode));
@@ -201,7 +201,7 @@ namespace CommonFrontEnd.ViewModel.Order
                 splitInstructionId = instruction.SplitInstructionID;
                 rate = instruction.ConditionPrice;
             }
-        internal void 슥(long scripCode, CommonFrontEnd.Model.Trade.ScripWiseDetailPositionModel position)
+        internal void FillFromScripWisePosition(long scripCode, CommonFrontEnd.Model.Trade.ScripWiseDetailPositionModel position)
         {
             int precision = CommonFrontEnd.SharedMemories.MasterSharedMemory.objScripMasterDictAll[Convert.ToInt32(scripCode)].Precision;
             ScripSelectedSegment = CommonFrontEnd.Common.CommonFunctions.GetSegmentID(scripCode);
@@ -209,7 +209,7 @@ namespace CommonFrontEnd.ViewModel.Order
 
             if (ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Derivative.ToString() || ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Currency.ToString() || ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Commodity.ToString())
             {
-                슥(scripCode, CommonFrontEnd.Global.UtilityOrderDetails.GETInstance.CurrentOrderEntry.ToString());
+                FillFromOrderKey(scripCode, CommonFrontEnd.Global.UtilityOrderDetails.GETInstance.CurrentOrderEntry.ToString());
             }
 
             // The quantity is the absolute net position, so a short position of -150 fills 150.
@@ -310,7 +310,7 @@ namespace CommonFrontEnd.ViewModel.Order
             // shown above.
             CommonFrontEnd.Global.UtilityOrderDetails.GETInstance.SquareOffqty = Convert.ToInt32(qty);
         }
-        internal void 슥(long scripCode, CommonFrontEnd.Model.Trade.CWSWDetailPositionModel position)
+        internal void FillFromClientWisePosition(long scripCode, CommonFrontEnd.Model.Trade.CWSWDetailPositionModel position)
         {
             int precision = CommonFrontEnd.SharedMemories.MasterSharedMemory.objScripMasterDictAll[Convert.ToInt32(scripCode)].Precision;
             ScripSelectedSegment = CommonFrontEnd.Common.CommonFunctions.GetSegmentID(scripCode);
@@ -318,7 +318,7 @@ namespace CommonFrontEnd.ViewModel.Order
 
             if (ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Derivative.ToString() || ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Currency.ToString() || ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Commodity.ToString())
             {
-                슥(scripCode, CommonFrontEnd.Global.UtilityOrderDetails.GETInstance.CurrentOrderEntry.ToString());
+                FillFromOrderKey(scripCode, CommonFrontEnd.Global.UtilityOrderDetails.GETInstance.CurrentOrderEntry.ToString());
             }
 
             if (position.NetQty < 0)
@@ -468,7 +468,7 @@ namespace CommonFrontEnd.ViewModel.Order
         /// function handling order cancellation of position book.
         /// </summary>
         /// <param name="order"></param>
-        public void 싟(CommonFrontEnd.Model.Order.OrderModel order)
+        public void FillFromInstitutionalOrder(CommonFrontEnd.Model.Order.OrderModel order)
         {
             int tempprecision = CommonFrontEnd.SharedMemories.MasterSharedMemory.objScripMasterDictAll[Convert.ToInt32(order.ScripCode)].Precision;
             ScripSelectedSegment = CommonFrontEnd.Common.CommonFunctions.GetSegmentID(order.ScripCode);
@@ -493,7 +493,7 @@ namespace CommonFrontEnd.ViewModel.Order
         /// function handling five-lac qty.
         /// </summary>
         /// <param name="args"></param>
-        private void 슥(TextCompositionEventArgs args)
+        private void HandleFiveLacTextInput(TextCompositionEventArgs args)
         {
             if (isFiveLacSelected)
             {

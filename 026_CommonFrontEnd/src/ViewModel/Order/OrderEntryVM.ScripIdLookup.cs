@@ -15,7 +15,7 @@ namespace CommonFrontEnd.ViewModel.Order
         /// expiry, strike) and stores it in ScripIDSelected. The parameter is not read. When no
         /// branch matches, ScripIDSelected keeps its previous value.
         /// </summary>
-        void 시(object parameter)
+        void ResolveScripId(object parameter)
         {
             try
             {

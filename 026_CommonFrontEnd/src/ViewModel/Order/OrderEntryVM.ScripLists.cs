@@ -23,7 +23,7 @@ namespace CommonFrontEnd.ViewModel.Order
         /// so a missing master dictionary leaves an empty list rather than the previous one. Only
         /// equity and debt drop blocked groups; EGR and NEquity take every entry.
         /// </summary>
-        private void 시(string a)
+        private void FillScripCodeList(string a)
         {
             if (a == ScripSegment.Equity.ToString())
             {
@@ -97,7 +97,7 @@ namespace CommonFrontEnd.ViewModel.Order
         /// Same segment rules as the code list, but yields symbols. Blocked codes are mapped to
         /// symbols through GetScripId, so removal depends on that mapping matching ScripId.
         /// </summary>
-        private void 슪(string a)
+        private void FillScripSymbolList(string a)
         {
             if (a == ScripSegment.Equity.ToString())
             {
@@ -163,7 +163,7 @@ namespace CommonFrontEnd.ViewModel.Order
         /// Builds ScripNameLst for the segment. No blocked-group removal happens here, so names of
         /// blocked scrips stay in the list.
         /// </summary>
-        private void 쌄(string a)
+        private void FillScripNameList(string a)
         {
             if (a == ScripSegment.Equity.ToString())
             {
@@ -206,7 +206,7 @@ namespace CommonFrontEnd.ViewModel.Order
         /// the value changes, to avoid redundant change notifications. Unknown codes leave the
         /// selection untouched.
         /// </summary>
-        private void 쌢(long a)
+        private void SyncSelectionToScripCode(long a)
         {
             if (MasterSharedMemory.objScripMasterDictAll.ContainsKey(a))
             {

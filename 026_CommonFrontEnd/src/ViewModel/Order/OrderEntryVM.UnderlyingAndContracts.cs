@@ -20,7 +20,7 @@ namespace CommonFrontEnd.ViewModel.Order
         /// exchange nothing is changed. Any exception is logged and swallowed, so the lists can be
         /// left half filled.
         /// </summary>
-        private void 쌜(string scripSegment)
+        private void FillContractPickers(string scripSegment)
         {
             try
             {

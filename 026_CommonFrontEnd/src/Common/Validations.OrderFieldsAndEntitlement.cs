@@ -618,7 +618,7 @@ namespace CommonFrontEnd.Common
         /// </summary>
         public static bool TraderEntitlementValidations(OrderModel omodel, ref string Validate_Message, string CallingScreen)
         {
-            if (슥.싱.IsMoveToCMFCheckedGlobal)
+            if (SIngletonClass.IsMoveToCMFCheckedGlobal)
             {
                 if (UtilityTradeEntitlementParameters.IsClientMasterExpired)
                 {
@@ -654,7 +654,7 @@ namespace CommonFrontEnd.Common
         /// </summary>
         public static bool TraderEntitlementValidationsForBasket(OrderModel omodel, ref string Validate_Message, string CallingScreen)
         {
-            if (슥.싱.IsMoveToCMFCheckedGlobal)
+            if (SIngletonClass.IsMoveToCMFCheckedGlobal)
             {
                 if (UtilityTradeEntitlementParameters.IsClientMasterExpired)
                 {

@@ -188,7 +188,7 @@ namespace CommonFrontEnd.SharedMemories
                         {
                             // The fund manager key uses the logged-in institution ID as the member
                             // part, not a field from the record.
-                            int num9 = global::슥.싱.GETInstance.InstId * 10000 + parentInstructionModel.FundManagerId;
+                            int num9 = SIngletonClass.GETInstance.InstId * 10000 + parentInstructionModel.FundManagerId;
                             if (MainWindowVM.GetInstance.DealerMemory.ContainsKey(num9))
                             {
                                 parentInstructionModel.FundManagerName = MainWindowVM.GetInstance.DealerMemory[num9].DealerName;

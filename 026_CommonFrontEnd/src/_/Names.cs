@@ -4,12 +4,6 @@ using CommonFrontEnd.SharedMemories;
 
 namespace 슥
 {
-    // The login session (MarketWatch.Shared.SessionData) read under the names the pieces of this
-    // folder use.
-    internal class 싱 : SIngletonClass
-    {
-    }
-
     internal class CMemory : SIngletonClass
     {
     }

@@ -271,7 +271,7 @@ namespace 슥
                 if (ParentQuickSplitCollection != null && ParentQuickSplitCollection.Count > 0 && SelectedBroker != null && !string.IsNullOrEmpty(SelectedBroker.BrokerName))
                 {
                     // The broker status is checked only for a dealer on an institution terminal.
-                    if (싱.GETInstance.IsInstTerminal && 싱.GETInstance.Role == UserType.InstDealer.ToString())
+                    if (CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.IsInstTerminal && CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.Role == UserType.InstDealer.ToString())
                     {
                         if (!InstitutionSplitInstructionViewModel.GetInstance.VerifySelectedBrokerStatus(SelectedBroker.BrokerName))
                             return;
@@ -436,7 +436,7 @@ namespace 슥
                     foreach (int dealerTraderId in MainWindowVM.GetInstance.MappedDealersTraders)
                     {
                         DealerTraderModel dealer = null;
-                        if (싱.GETInstance.IsInstTerminal)
+                        if (CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.IsInstTerminal)
                         {
                             // The trader lookup runs only on an institution terminal; otherwise no
                             // dealer is found and the entry is skipped.
@@ -446,7 +446,7 @@ namespace 슥
                             continue;
                         // The key joins the digits of the two IDs as text; for example, InstId 12
                         // and member 345 give 12345.
-                        brokerKey = Convert.ToInt64(싱.GETInstance.InstId.ToString() + dealer.UserMemberId.ToString());
+                        brokerKey = Convert.ToInt64(CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.InstId.ToString() + dealer.UserMemberId.ToString());
                         if (dealer != null && MainWindowVM.GetInstance.BrokerEmpanelmentMemory != null && MainWindowVM.GetInstance.BrokerEmpanelmentMemory.ContainsKey(brokerKey))
                         {
                             BrokerLookup broker = new BrokerLookup
@@ -534,7 +534,7 @@ namespace 슥
             BrokerLookup broker;
             // This key is built the same way as in LoadBrokerNames, so both look up the same
             // empanelment entry.
-            long brokerKey = Convert.ToInt64(싱.GETInstance.InstId.ToString() + empanelment.BrokerId.ToString());
+            long brokerKey = Convert.ToInt64(CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.InstId.ToString() + empanelment.BrokerId.ToString());
             try
             {
                 if (BrokerNameList != null && BrokerNameList.Count > 0)

@@ -12,7 +12,7 @@ namespace CommonFrontEnd.ViewModel.Institution
         /// </summary>
         private void InstitutionSplitInstructionSaveExecute()
         {
-            if (!global::슥.싱.GETInstance.IsInstServerConnected && !global::슥.싱.GETInstance.IsInstTerminal)
+            if (!CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.IsInstServerConnected && !CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.IsInstTerminal)
             {
                 CommonFrontEnd.Common.CommonFunctions.IsInstServerConnectedCheck();
             }
@@ -44,7 +44,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                             this.ReplyMessage = b.wn.싵싦();
                             return;
                         }
-                        else if (SelectedParentInstructionId.ToLower() == 쌘쌕.ToLower() && 슥.싱.GETInstance.IsInstTerminal && !슥.싱.GETInstance.BrokerMasterUpload)
+                        else if (SelectedParentInstructionId.ToLower() == 쌘쌕.ToLower() && CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.IsInstTerminal && !CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.BrokerMasterUpload)
                         {
                             MessageBox.Show(b.wn.싵싃(), b.wn.싧싘(), MessageBoxButton.OK, MessageBoxImage.Error);
                             return;
@@ -60,7 +60,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                         }
                         else
                         {
-                            if (!슥.싱.GETInstance.IsInstTerminal)
+                            if (!CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.IsInstTerminal)
                             {
                                 if (!FilledCommon(ParentInstructionID, SplitLatestInstructionID))
                                     return;
@@ -78,7 +78,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                             }
                         }
 
-                        if (슥.싱.GETInstance.IsInstTerminal)
+                        if (CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.IsInstTerminal)
                         {
                             if (SplitLatestInstructionID == 0)
                             {
@@ -214,7 +214,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                                 return;
                         }
 
-                        if (슥.싱.GETInstance.IsInstTerminal)
+                        if (CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.IsInstTerminal)
                         {
                             // On a modify, only the increase over the split's stored quantity must
                             // come out of the parent's pending balance. For example, stored 400
@@ -380,7 +380,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                             return;
                         }
 
-                        if (슥.싱.GETInstance.IsInstTerminal)
+                        if (CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.IsInstTerminal)
                         {
                             // Member and trader differ between terminal and non-terminal desks
                             // only in the messages shown. The 슱 entry counts the same as no
@@ -422,7 +422,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                             }
                         }
 
-                        if (슥.싱.GETInstance.NewRole == b.wn.싎싩() && this.SelectedFundManager == null)
+                        if (CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.NewRole == b.wn.싎싩() && this.SelectedFundManager == null)
                         {
                             this.ReplyMessage = b.wn.싵싏();
                             InstitutionSplitInstructionViewModel.institutionSplitInstructionView?.cboFundManager.Focus();
@@ -431,7 +431,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                             return;
                         }
 
-                        if (isNEW == b.wn.싧슦() && 슥.싱.GETInstance.IsInstTerminal)
+                        if (isNEW == b.wn.싧슦() && CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.IsInstTerminal)
                         {
                             // The broker's status is verified only for brand-new orders on a
                             // terminal.
@@ -555,7 +555,7 @@ Model.Institution.InstructionStatus.FE.ToString() &&
                         if (splitInstructionRequest == null)
                             return;
 
-                        if (슥.싱.GETInstance.Role?.ToLower() != Common.Enumerations.Role.Trader.ToString().ToLower())
+                        if (CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.Role?.ToLower() != Common.Enumerations.Role.Trader.ToString().ToLower())
                         {
                             if (this.Title != b.wn.싞슾())
                             {
@@ -590,7 +590,7 @@ Model.Institution.InstructionStatus.FE.ToString() &&
 
                         this.splitInstructionRequest.InternalRemarksForSplit = this.InternalRemarksForSplit;
 
-                        if (!슥.싱.GETInstance.IsInstTerminal)
+                        if (!CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.IsInstTerminal)
                         {
                             // Only non-terminal desks send the quantity change. On a terminal,
                             // instforline stays 0.

@@ -173,7 +173,7 @@ namespace CommonFrontEnd.ViewModel.Login
         /// </summary>
         private void SetMaxLength()
         {
-            if (싱.GETInstance.IsInstTerminal)
+            if (CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.IsInstTerminal)
             {
                 MaxLength_Inst = 15;
             }
@@ -265,7 +265,7 @@ namespace CommonFrontEnd.ViewModel.Login
         /// </summary>
         public void CloseWindow(object parameter)
         {
-            if (!싱.GETInstance.IsGraceLoggedIn)
+            if (!CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.IsGraceLoggedIn)
             {
                 ClearPasswordFields(1);
                 SaveWindowPosition(parameter);
@@ -285,7 +285,7 @@ namespace CommonFrontEnd.ViewModel.Login
 
                 }
             }
-            else if (싱.GETInstance.IsGraceLoggedIn)
+            else if (CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.IsGraceLoggedIn)
             {
                 if (parameter != null && System.Convert.ToString(parameter) == b.wn.쌚싟())
                 {
@@ -302,7 +302,7 @@ namespace CommonFrontEnd.ViewModel.Login
             // On a logged-in institution terminal, a waiting event is signalled when an
             // institution auth response has been flagged, so anything blocked on it can continue
             // after the dialog closes.
-            if (싱.GETInstance.IsInstTerminal && 싱.GETInstance.IsLoggedIN)
+            if (CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.IsInstTerminal && CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.IsLoggedIN)
             {
                 if (INSTAuthenticationProcessor.IsInstAuthResponse == true)
                 {
@@ -710,7 +710,7 @@ namespace CommonFrontEnd.ViewModel.Login
                 // The institution request is sent when the terminal is an institution terminal or
                 // is not flagged as the other terminal type; only the remaining case reaches the
                 // member/trader request below.
-                if (System.Convert.ToBoolean(싱.GETInstance.IsInstTerminal) == true || System.Convert.ToBoolean(싱.GETInstance.IsZalvitroTerminal) != true)
+                if (System.Convert.ToBoolean(CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.IsInstTerminal) == true || System.Convert.ToBoolean(CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.IsZalvitroTerminal) != true)
                 {
                     #region Eticket
                     EChangePWDINSTRequest changePasswordRequest = new EChangePWDINSTRequest();
@@ -718,15 +718,15 @@ namespace CommonFrontEnd.ViewModel.Login
                     // from the session's institution and dealer ids.
                     changePasswordRequest.TargetMember = -1;
                     changePasswordRequest.TargetTrader = -1;
-                    changePasswordRequest.SourceMember = 싱.GETInstance.InstId;
+                    changePasswordRequest.SourceMember = CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.InstId;
                     changePasswordRequest.RandomKey = 0;
-                    changePasswordRequest.SourceTrader = 싱.GETInstance.DealerId;
+                    changePasswordRequest.SourceTrader = CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.DealerId;
                     changePasswordRequest.OldPassword = oldPassword;
                     // A marker is stored on the shared session before the request goes out, so it
                     // is in place when the reply is handled.
-                    싱.GETInstance.passwordreset = b.wn.쌚쌜();
+                    CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.passwordreset = b.wn.쌚쌜();
 
-                    changePasswordRequest.RequestInstTraderId = 싱.GETInstance.DealerId;
+                    changePasswordRequest.RequestInstTraderId = CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.DealerId;
                     changePasswordRequest.NewPassword = newPassword;
                     CommonFrontEnd.Processor.INST.INSTAuthenticationProcessor objAP = new CommonFrontEnd.Processor.INST.INSTAuthenticationProcessor();
                     objAP.ProcessChangePWDRequest(changePasswordRequest);
@@ -790,7 +790,7 @@ namespace CommonFrontEnd.ViewModel.Login
                 CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), b.wn.싿슰(), COLUMN_AUDIT, column2, column3, column4, ReplyTextBox, 0, 0);
                 return false;
             }
-            else if (!싱.GETInstance.IsInstTerminal)
+            else if (!CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.IsInstTerminal)
             {
                 #region ===============================================New_Pwd_Validation==================================================================
 
@@ -887,14 +887,14 @@ namespace CommonFrontEnd.ViewModel.Login
             #region =====================COMMON Condition===========================
             // The old entry must equal the session's decrypted password exactly, with case and
             // whitespace significant.
-            if (싱.GETInstance.DecryptedPassword != oldPassword)
+            if (CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.DecryptedPassword != oldPassword)
             {
                 ReplyTextBox = b.wn.쌚쌒();
                 COLUMN_AUDIT = b.wn.쌚슭();
                 CommonFrontEnd.Common.CommonFunctions.WriteIntoInstitueErrorLogFile(b.wn.싿싌(), b.wn.싿슰(), COLUMN_AUDIT, column2, column3, column4, ReplyTextBox, 0, 0);
                 return false;
             }
-            else if (싱.GETInstance.DecryptedPassword == newPassword && 싱.GETInstance.DecryptedPassword == confirmPassword)
+            else if (CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.DecryptedPassword == newPassword && CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.DecryptedPassword == confirmPassword)
             {
                 ReplyTextBox = b.wn.쌚식();
                 COLUMN_AUDIT = b.wn.쌚슭();
@@ -936,15 +936,15 @@ namespace CommonFrontEnd.ViewModel.Login
         /// </summary>
         public void FillChangePasswordRequest(ref ChangePasswordRequest request, string oldPassword, string newPassword)
         {
-            request.MemberID = Convert.ToUInt16(싱.GETInstance.MemberId);
-            request.TraderID = Convert.ToUInt16(싱.GETInstance.TraderId);
+            request.MemberID = Convert.ToUInt16(CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.MemberId);
+            request.TraderID = Convert.ToUInt16(CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.TraderId);
             request.Password = oldPassword;
             request.Market = 1;
             request.Exchange = 1;
             request.NewPassword = newPassword;
             request.Filler_c = b.wn.슱();
             // The session's request trader id is set to the trader id sending this request.
-            싱.GETInstance.RequestTraderId = 싱.GETInstance.TraderId;
+            CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.RequestTraderId = CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.TraderId;
         }
     }
 }

@@ -267,7 +267,7 @@ namespace CommonFrontEnd.ViewModel.Order
                 }
                 // Short names are resolved only for the Trader role. Other roles always see the
                 // full client id.
-                if (CommonFrontEnd.SharedMemories.MasterSharedMemory.objClientMasterDict != null && CommonFrontEnd.SharedMemories.MasterSharedMemory.objClientMasterDict.Count > 0 && 싱.GETInstance.Role == CommonFrontEnd.Common.Enumerations.Role.Trader.ToString())
+                if (CommonFrontEnd.SharedMemories.MasterSharedMemory.objClientMasterDict != null && CommonFrontEnd.SharedMemories.MasterSharedMemory.objClientMasterDict.Count > 0 && CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.Role == CommonFrontEnd.Common.Enumerations.Role.Trader.ToString())
                 {
                     // Contains only finds a candidate. The equality check below accepts it only
                     // when the complete id matches exactly. Otherwise the full position client id
@@ -367,7 +367,7 @@ namespace CommonFrontEnd.ViewModel.Order
                     chkBOWOrder = false;
                     qty = QuantityBackup;
                 }
-                if (CommonFrontEnd.SharedMemories.MasterSharedMemory.objClientMasterDict != null && CommonFrontEnd.SharedMemories.MasterSharedMemory.objClientMasterDict.Count > 0 && 싱.GETInstance.Role == CommonFrontEnd.Common.Enumerations.Role.Trader.ToString())
+                if (CommonFrontEnd.SharedMemories.MasterSharedMemory.objClientMasterDict != null && CommonFrontEnd.SharedMemories.MasterSharedMemory.objClientMasterDict.Count > 0 && CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.Role == CommonFrontEnd.Common.Enumerations.Role.Trader.ToString())
                 {
                     // The exact-match rule is the same as in the other position overload.
                     KeyValuePair<string, CommonFrontEnd.SharedMemories.MasterSharedMemory.ClientMaster> ObjClientMaster = CommonFrontEnd.SharedMemories.MasterSharedMemory.objClientMasterDict.Where(n => n.Value.CompleteClientId.Contains(position.ClientID)).FirstOrDefault();
@@ -412,10 +412,10 @@ namespace CommonFrontEnd.ViewModel.Order
         /// <param name="param"></param>
         private void HandleSwiftOrderEntry(object param)
         {
-            if (싱.GETInstance.IsLoggedIN == true)
+            if (CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.IsLoggedIN == true)
             {
                 // Admin users never get the quick order window.
-                if (싱.GETInstance.Role != CommonFrontEnd.Common.Enumerations.Role.Admin.ToString())
+                if (CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.Role != CommonFrontEnd.Common.Enumerations.Role.Admin.ToString())
                 {
                     // The caller's param is always replaced with a value chosen by the sell
                     // checkbox.
@@ -580,7 +580,7 @@ namespace CommonFrontEnd.ViewModel.Order
         {
             // The refresh flag is cleared only on the success path. It stays set after either
             // error branch.
-            싱.GETInstance.IsRefreshClickButtobOnNOE = true;
+            CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.IsRefreshClickButtobOnNOE = true;
 
             // The code stays -1 for any segment not listed, which leads to the error message
             // below.
@@ -630,7 +630,7 @@ namespace CommonFrontEnd.ViewModel.Order
                         chkSplitOrder = true;
                     }
                     NormalOrderEntryType = string.Empty;
-                    싱.GETInstance.IsRefreshClickButtobOnNOE = false;
+                    CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.IsRefreshClickButtobOnNOE = false;
                 }
                 }
 

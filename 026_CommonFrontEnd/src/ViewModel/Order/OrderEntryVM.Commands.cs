@@ -736,7 +736,7 @@ namespace CommonFrontEnd.ViewModel.Order
             bool IsBusyLoading;
             // BOW orders and NEquity scrips need a validated BOW login. Without one only the error
             // is shown and no window is opened or changed.
-            if (!싱.GETInstance.IsBOWLoggedIN && (chkBOWOrder || ScripSelectedSegment.ToUpper() == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.NEquity.ToString().ToUpper()))
+            if (!CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.IsBOWLoggedIN && (chkBOWOrder || ScripSelectedSegment.ToUpper() == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.NEquity.ToString().ToUpper()))
             {
                 ErrorMsg = CommonFrontEnd.Common.LogMessages.BOW_OTP_NOT_VALIDTED_CONTENT;
             }
@@ -803,7 +803,7 @@ namespace CommonFrontEnd.ViewModel.Order
                     // ticked maps to BOWBSE. Equity without BOW ticked maps to ZALVITRO. NEquity with
                     // BOW allowed maps to BOWNSE. Otherwise the segment in the window is left as
                     // it was.
-                    if (싱.GETInstance.IsBowAllowed && chkBOWOrder == true
+                    if (CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.IsBowAllowed && chkBOWOrder == true
                             && ScripSelectedSegment.ToUpper() == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Equity.ToString().ToUpper())
                     {
                         ((CommonFrontEnd.ViewModel.Order.OrderSlicingViewModel)orderSlicingWindow.cmbScrip.DataContext).SelectedSegment = CommonFrontEnd.Common.Enumerations.SegmentId.BOWBSE.ToString();
@@ -812,7 +812,7 @@ namespace CommonFrontEnd.ViewModel.Order
                     {
                         ((CommonFrontEnd.ViewModel.Order.OrderSlicingViewModel)orderSlicingWindow.cmbScrip.DataContext).SelectedSegment = CommonFrontEnd.Common.Enumerations.SegmentId.ZALVITRO.ToString();
                     }
-                    else if (싱.GETInstance.IsBowAllowed == true
+                    else if (CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.IsBowAllowed == true
                               && ScripSelectedSegment.ToUpper() == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.NEquity.ToString().ToUpper())
                     {
                         ((CommonFrontEnd.ViewModel.Order.OrderSlicingViewModel)orderSlicingWindow.cmbScrip.DataContext).SelectedSegment = CommonFrontEnd.Common.Enumerations.SegmentId.BOWNSE.ToString();
@@ -962,7 +962,7 @@ namespace CommonFrontEnd.ViewModel.Order
                 NotifyPropertyChanged("chkBOWOrder");
                 if (bPrevBOWStatus_PR177 == false && chkBOWOrder)
                 {
-                    if (!싱.GETInstance.IsBOWLoggedIN)
+                    if (!CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.IsBOWLoggedIN)
                         boolBowNotLogin_PR177 = true;
                 }
                 // ExecuteBlockDealSubmitButton runs on every set, whether the value changed or not. The login message is

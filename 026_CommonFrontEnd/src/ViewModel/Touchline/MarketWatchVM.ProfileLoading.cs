@@ -78,11 +78,11 @@ namespace CommonFrontEnd.ViewModel.Touchline
         {
             Initialize();
 
-            if (global::슥.싱.GETInstance.IsInstTerminal)
+            if (SIngletonClass.GETInstance.IsInstTerminal)
             {
-                global::슥.싱.GETInstance.Hideshowselection = b.wn.싧쌏();
+                SIngletonClass.GETInstance.Hideshowselection = b.wn.싧쌏();
             }
-            if (global::슥.싱.GETInstance.Hideshowselection == b.wn.싧쌏()) Hideshowselection = true;
+            if (SIngletonClass.GETInstance.Hideshowselection == b.wn.싧쌏()) Hideshowselection = true;
             else Hideshowselection = false;
             oDataAccessLayer = new DataAccessLayer();
             // Two layers connect with index 0 and one with index 1. The index-1 layer is the one
@@ -117,11 +117,11 @@ namespace CommonFrontEnd.ViewModel.Touchline
         {
             Initialize();
 
-            if (global::슥.싱.GETInstance.IsInstTerminal)
+            if (SIngletonClass.GETInstance.IsInstTerminal)
             {
-                global::슥.싱.GETInstance.Hideshowselection = b.wn.싧쌏();
+                SIngletonClass.GETInstance.Hideshowselection = b.wn.싧쌏();
             }
-            if (global::슥.싱.GETInstance.Hideshowselection == b.wn.싧쌏()) Hideshowselection = true;
+            if (SIngletonClass.GETInstance.Hideshowselection == b.wn.싧쌏()) Hideshowselection = true;
             else Hideshowselection = false;
             oDataAccessLayer = new DataAccessLayer();
             oDataAccessLayer.Connect(0);
@@ -151,11 +151,11 @@ namespace CommonFrontEnd.ViewModel.Touchline
         /// </summary>
         public MarketWatchVM()
         {
-            if (global::슥.싱.GETInstance.IsInstTerminal)
+            if (SIngletonClass.GETInstance.IsInstTerminal)
             {
-                global::슥.싱.GETInstance.Hideshowselection = b.wn.싧쌏();
+                SIngletonClass.GETInstance.Hideshowselection = b.wn.싧쌏();
             }
-            if (global::슥.싱.GETInstance.Hideshowselection == b.wn.싧쌏()) Hideshowselection = true;
+            if (SIngletonClass.GETInstance.Hideshowselection == b.wn.싧쌏()) Hideshowselection = true;
             else Hideshowselection = false;
             oDataAccessLayer = new DataAccessLayer();
             oDataAccessLayer.Connect(0);

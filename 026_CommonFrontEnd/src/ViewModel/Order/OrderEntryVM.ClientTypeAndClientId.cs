@@ -25,19 +25,19 @@ namespace CommonFrontEnd.ViewModel.Order
                     BOWclientinputEnabled = true;
                 }
 
-                // The whole refresh below runs only while 쌖싩 is true. OnClientIDLostFocus sets it
+                // The whole refresh below runs only while clientTypeRefreshEnabled is true. OnClientIDLostFocus sets it
                 // false while it works, and it is set back to true at the end of this method.
-                if (쌖싩)
+                if (clientTypeRefreshEnabled)
                 {
-                    // 쌖싘 is set false here and again after each LostFocusClientID call.
-                    // OnClientIDLostFocus skips its body while 쌖싘 is false.
-                    쌖싘 = false;
+                    // clientIdLostFocusEnabled is set false here and again after each LostFocusClientID call.
+                    // OnClientIDLostFocus skips its body while clientIdLostFocusEnabled is false.
+                    clientIdLostFocusEnabled = false;
                     ClientName = string.Empty;
 
                     if (IsBOW)
                     {
                         LostFocusClientID();
-                        쌖싘 = false;
+                        clientIdLostFocusEnabled = false;
                         txtParticipantCode = string.Empty;
 
                         ClientName = string.Empty;
@@ -92,7 +92,7 @@ namespace CommonFrontEnd.ViewModel.Order
                     {
                         clientinputEnabled = true;
                         LostFocusClientID();
-                        쌖싘 = false;
+                        clientIdLostFocusEnabled = false;
 
                         // The circuit-breaker filter keeps only clients whose CircuitStatus is
                         // true. When it is off, every client counts. A count above zero guarantees
@@ -267,7 +267,7 @@ namespace CommonFrontEnd.ViewModel.Order
                     RequestedSelectedClientChecks();
                 }
 
-                // This block and the one below run even when 쌖싩 was false. OWN text and an empty
+                // This block and the one below run even when clientTypeRefreshEnabled was false. OWN text and an empty
                 // code are therefore enforced on every type change.
                 if (clienttypeselected == Enumerations.Order.ClientTypes.OWN.ToString())
                 {
@@ -292,7 +292,7 @@ namespace CommonFrontEnd.ViewModel.Order
                 }
 
                 // Re-enabled at the end, so the block above runs again on the next type change.
-                쌖싩 = true;
+                clientTypeRefreshEnabled = true;
             }
         }
 
@@ -369,13 +369,13 @@ namespace CommonFrontEnd.ViewModel.Order
             {
                 try
                 {
-                    // Skipped while 쌖싘 is false, which OnClientTypeChanged sets during its
+                    // Skipped while clientIdLostFocusEnabled is false, which OnClientTypeChanged sets during its
                     // refresh.
-                    if (쌖싘)
+                    if (clientIdLostFocusEnabled)
                     {
                         // Cleared so that assigning clienttypeselected below does not rerun the
                         // type-change refresh until it is set back there.
-                        쌖싩 = false;
+                        clientTypeRefreshEnabled = false;
 
                         var IsBOW = false;
                         //BOW ISIN
@@ -447,8 +447,8 @@ namespace CommonFrontEnd.ViewModel.Order
                         }
                     }
                     // Set back to true even when the body was skipped. An exception jumps past
-                    // this line, so 쌖싘 keeps its previous value.
-                    쌖싘 = true;
+                    // this line, so clientIdLostFocusEnabled keeps its previous value.
+                    clientIdLostFocusEnabled = true;
                 }
                 catch (Exception ex)
                 {

@@ -21,11 +21,11 @@ namespace CommonFrontEnd.ViewModel.Order
 			try
 			{
 				//to avoid double call to this method - redundant call because of dual call (dual call will be happen when ctrl + p will be pressed)
-				if (쌖싘)
+				if (clientIdLostFocusEnabled)
 				{
-					// 쌖싩 is cleared on every handled call, before any lookup, so it reads false
-					// whenever the flag 쌖싘 was set on entry.
-					쌖싩 = false;
+					// clientTypeRefreshEnabled is cleared on every handled call, before any lookup, so it reads false
+					// whenever the flag clientIdLostFocusEnabled was set on entry.
+					clientTypeRefreshEnabled = false;
 
 					// When the selected client type equals the value from 쌐.싊쌑(), the typed ID is
 					// not resolved, and both the client name and the error message keep their
@@ -86,10 +86,10 @@ namespace CommonFrontEnd.ViewModel.Order
 					}
 				}
 
-				// 쌖싘 is set to true at the end of every call that does not throw, including calls
+				// clientIdLostFocusEnabled is set to true at the end of every call that does not throw, including calls
 				// that skipped the body. A call made while the flag is false therefore does
 				// nothing but re-arm it. If the body throws, the flag keeps its old value.
-				쌖싘 = true;
+				clientIdLostFocusEnabled = true;
 			}
 			catch (Exception ex)
 			{

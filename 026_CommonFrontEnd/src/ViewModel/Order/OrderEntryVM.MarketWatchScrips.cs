@@ -227,9 +227,9 @@ namespace CommonFrontEnd.ViewModel.Order
             // happen even when the lookup below is skipped.
             GETInstance.GlobalScripSelectedCode = ScripSelectedCode;
             CorpActionData = CommonFunctions.GetCorpAction(ScripSelectedCode);
-            // The block below runs only while 쌖실 is true, and 쌖실 is set back to true on every exit
+            // The block below runs only while scripLookupEnabled is true, and scripLookupEnabled is set back to true on every exit
             // path, so any caller that clears it skips the lookups for exactly one call.
-            if (쌖실)
+            if (scripLookupEnabled)
             {
                 쌖식 = false;
                 // A code of 0 means nothing is selected, so symbol and name are blanked rather
@@ -282,9 +282,9 @@ namespace CommonFrontEnd.ViewModel.Order
                     ScripNameSelected = string.Empty;
                 }
             }
-            // This runs whether or not the block above ran, so a cleared 쌖실 suppresses only the
+            // This runs whether or not the block above ran, so a cleared scripLookupEnabled suppresses only the
             // next lookup.
-            쌖실 = true;
+            scripLookupEnabled = true;
         }
 
         #endregion

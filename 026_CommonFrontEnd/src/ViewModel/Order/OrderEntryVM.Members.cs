@@ -120,12 +120,12 @@ namespace CommonFrontEnd.ViewModel.Order
         private string messageCategory;
         private bool _btnLimitEnability;
         private bool _isFiveLacSelected;
-        private bool 쌖싘;
+        private bool clientIdLostFocusEnabled;
         private bool 쌖식;
-        private long 쌖신;
+        private long steppedQuantity;
         private string errorMessage;
-        private bool 쌖실;
-        private bool 쌖싩;
+        private bool scripLookupEnabled;
+        private bool clientTypeRefreshEnabled;
         private bool 쌖싮;
         private bool _btnOCOLimitEnability;
         private string 쌖싴;

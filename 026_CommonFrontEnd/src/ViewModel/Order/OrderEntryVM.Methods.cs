@@ -402,7 +402,7 @@ namespace CommonFrontEnd.ViewModel.Order
         private static readonly string szMonth = b.wn.싏싐();
 
         /// <summary>The segments offered in the explorer.</summary>
-        private readonly Dictionary<string, object> 쌓쌢 = new Dictionary<string, object>();
+        private readonly Dictionary<string, object> explorerSegments = new Dictionary<string, object>();
 
         /// <summary>Every T under the element, children first.</summary>
         private static IEnumerable<T0> 슥<T0>(DependencyObject source) where T0 : DependencyObject

@@ -347,7 +347,7 @@ namespace CommonFrontEnd.ViewModel.Order
                 }
             }
             // Set on every call, including ignored or null selections.
-            쌖실 = true;
+            scripLookupEnabled = true;
         }
     }
 }

@@ -137,10 +137,10 @@ namespace CommonFrontEnd.ViewModel.Order
 			long result = 0L;
 			string text = b.wn.슱();
 			int num = 0;
-			쌖신 = 0L;
+			steppedQuantity = 0L;
 			// A non-numeric or empty qty parses as 0, so stepping starts from zero rather than
 			// failing.
-			long.TryParse(qty, out 쌖신);
+			long.TryParse(qty, out steppedQuantity);
 			if (ScripSelectedSegment == ScripSegment.Equity.ToString() || ScripSelectedSegment == ScripSegment.Debt.ToString() || ScripSelectedSegment == ScripSegment.EGR.ToString() || ScripSelectedSegment == ScripSegment.NEquity.ToString())
 			{
 				result = ScripSelectedCode;
@@ -156,21 +156,21 @@ namespace CommonFrontEnd.ViewModel.Order
 			num = CommonFrontEnd.SharedMemories.MasterSharedMemory.objScripMasterDictAll[result].MarketLot;
 			if (Convert.ToString(parameter) == b.wn.쌆쌕())
 			{
-				쌖신 += num;
+				steppedQuantity += num;
 			}
 			else if (Convert.ToString(parameter) == b.wn.쌆슨())
 			{
 				// Stepping down never leaves a zero or negative quantity: it falls back to one
 				// lot, e.g. qty 50 with lot 100 becomes 100 instead of -50.
-				쌖신 -= num;
-				if (!(쌖신 > 0))
+				steppedQuantity -= num;
+				if (!(steppedQuantity > 0))
 				{
-					쌖신 = num;
+					steppedQuantity = num;
 				}
 			}
 			// Any parameter other than the two step keys leaves the parsed value unchanged, so qty
 			// is only normalised to its numeric text.
-			qty = Convert.ToString(쌖신);
+			qty = Convert.ToString(steppedQuantity);
 		}
 
 		/// <summary>

@@ -23,9 +23,9 @@ namespace CommonFrontEnd.ViewModel.Order
             {
                 // The flag is only set true at the end of this method, so the first call does
                 // nothing but arm it; every later call runs the full lookup.
-                if (쌖싘)
+                if (clientIdLostFocusEnabled)
                 {
-                    쌖싩 = false;
+                    clientTypeRefreshEnabled = false;
 
                     int Clienttypeset = 0;
                     bool BOWOrd = false;
@@ -320,7 +320,7 @@ namespace CommonFrontEnd.ViewModel.Order
                     }
                 }
 
-                쌖싘 = true;//first time false
+                clientIdLostFocusEnabled = true;//first time false
             }
             catch (Exception e)
             {

@@ -341,7 +341,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
                 {
                     MarketWatchModel model = new MarketWatchModel();
                     model.Index = ObjTouchlineDataCollection.Count;
-                    this.슥(model, ConstantStrings.DefaultString);
+                    this.updateMarketWatchList(model, ConstantStrings.DefaultString);
                     if (scripInsertWindow != null && scripInsertWindow.IsActive)
                     {
                         scripInsertWindow.Hide();
@@ -420,7 +420,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
                     bowProcessor.ProcessBOWBroadcastTouchlineRequest(ScripCodeOnScriptID, 2);
                 }
                 model1.ExpiryDateL0 = CommonFunctions.GetExpiryDate(model1.Scriptcode0, Enumerations.Order.Exchanges.ZALVITRO.ToString(), CommonFunctions.GetSegmentID(model1.Scriptcode0));
-                this.슥(model1, ConstantStrings.DefaultString);
+                this.updateMarketWatchList(model1, ConstantStrings.DefaultString);
 
                 int checkSegment = CommonFunctions.GetSegmentFromScripCode(ScripCode);
 
@@ -486,7 +486,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
                 {
                     MarketWatchModel model = new MarketWatchModel();
                     model.Index = ObjTouchlineDataCollection.Count;
-                    this.슥(model, ConstantStrings.DefaultString);
+                    this.updateMarketWatchList(model, ConstantStrings.DefaultString);
                     if (scripInsertWindow != null && scripInsertWindow.IsActive)
                     {
                         scripInsertWindow.Hide();
@@ -709,7 +709,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
 
                 if (objRecordHelper.records[1].Length > 29)
                     model1.UpperCtLmt0 = objRecordHelper.records[1][29];
-                this.슥(model1, ConstantStrings.DefaultString);
+                this.updateMarketWatchList(model1, ConstantStrings.DefaultString);
 
                 int checkSegment = CommonFunctions.GetSegmentFromScripCode(ScripCode);
 

@@ -130,7 +130,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
                     // finally block sets the flags back to true.
                     if (PreDefined_Flag)
                     {
-                        싈쌞 = MarketMover_Flag = UserDefined_Flag = false;
+                        Indices_Flag = MarketMover_Flag = UserDefined_Flag = false;
                         MarketsComboSelectedItem = MarketsCombo[0];
                         ScripProfComboSelectedItem = ScripProfilingCombo[0];
                         MarketMoversSelectedItem = MarketMoversCombo[0];
@@ -162,7 +162,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
                 }
                 finally
                 {
-                    싈쌞 = MarketMover_Flag = UserDefined_Flag = true;
+                    Indices_Flag = MarketMover_Flag = UserDefined_Flag = true;
                 }
             }
         }
@@ -204,7 +204,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
                     if (MarketMover_Flag)
                     {
 
-                        PreDefined_Flag = 싈쌞 = UserDefined_Flag = false;
+                        PreDefined_Flag = Indices_Flag = UserDefined_Flag = false;
                         PreDefinedComboSelectedItem = PreDefinedCombo[0];
                         MarketsComboSelectedItem = MarketsCombo[0];
                         ScripProfComboSelectedItem = ScripProfilingCombo[0];
@@ -245,7 +245,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
                 }
                 finally
                 {
-                    PreDefined_Flag = 싈쌞 = UserDefined_Flag = true;
+                    PreDefined_Flag = Indices_Flag = UserDefined_Flag = true;
                 }
             }
         }

@@ -63,7 +63,6 @@ namespace CommonFrontEnd.ViewModel.Touchline
         private void UpdateMarketWatchLegItem(int row, ScripDetails scripDetails, int leg = 0) => UpdateScripData(row, scripDetails, leg);
         private static void ResetMarketWatchLegItem(MarketWatchModel item) => ResetTouchlineData(item);
         private void UpdateScripinWatch(object model, string updateType) => updateMarketWatchList(model, updateType);
-        private void 슥(object model, string updateType) => updateMarketWatchList(model, updateType);
         private void writeToCsv(MarketWatchModel model, StreamWriter writer, string separator) => Write_MWDataToFile(model, writer, separator);
         private void ExportRowData(MarketWatchModel model, StreamWriter writer, string separator) => Write_MWDataToFile(model, writer, separator);
         // A blank row goes in as a found scrip does: below the selected row, or last.

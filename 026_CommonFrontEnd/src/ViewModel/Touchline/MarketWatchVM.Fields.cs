@@ -20,7 +20,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
         private static string _groupComboSelectedItem;
 
         // The state of the key search, the scrip last selected, the scrip column names and the row being inserted.
-        private bool 싈쌞;
+        private bool Indices_Flag;
         private TimeSpan lastSearchKeyTime;
         private string typedSearchText = string.Empty;
         private static long selectedScripCode;

@@ -212,7 +212,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
                     // While this flag is set, the other selector combos are reset to their first
                     // entries, and their flags are lowered so that those resets do not trigger
                     // their own tab loads; the finally block raises them again.
-                    if (싈쌞)
+                    if (Indices_Flag)
                     {
                         UserDefined_Flag = false;
                         MarketMover_Flag = false;
@@ -307,7 +307,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
                     // flags are lowered for the same reason as in the markets path.
                     if (UserDefined_Flag == true)
                     {
-                        싈쌞 = false;
+                        Indices_Flag = false;
                         MarketMover_Flag = false;
                         PreDefined_Flag = false;
                         MarketsComboSelectedItem = MarketsCombo[0];
@@ -343,7 +343,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
                 }
                 finally
                 {
-                    싈쌞 = true;
+                    Indices_Flag = true;
                     MarketMover_Flag = true;
                     PreDefined_Flag = true;
                 }

@@ -289,14 +289,14 @@ namespace CommonFrontEnd.ViewModel.Order
 
                 // Add throws on a duplicate key, so these entries must not already be present when
                 // this runs.
-                쌓쌢.Add(ScripSegment.Equity.ToString(), null);
-                쌓쌢.Add(ScripSegment.Derivative.ToString(), null);
-                쌓쌢.Add(ScripSegment.Debt.ToString(), null);
-                쌓쌢.Add(ScripSegment.Currency.ToString(), null);
-                쌓쌢.Add(ScripSegment.Commodity.ToString(), null);
-                쌓쌢.Add(ScripSegment.EGR.ToString(), null);
+                explorerSegments.Add(ScripSegment.Equity.ToString(), null);
+                explorerSegments.Add(ScripSegment.Derivative.ToString(), null);
+                explorerSegments.Add(ScripSegment.Debt.ToString(), null);
+                explorerSegments.Add(ScripSegment.Currency.ToString(), null);
+                explorerSegments.Add(ScripSegment.Commodity.ToString(), null);
+                explorerSegments.Add(ScripSegment.EGR.ToString(), null);
                 if (InitialDataManager.GETInstance.IsBowAllowed)
-                    쌓쌢.Add(ScripSegment.NEquity.ToString(), null);
+                    explorerSegments.Add(ScripSegment.NEquity.ToString(), null);
 
                 // The default segment is Equity, the first entry listed.
                 ScripSelectedSegment = ScripSegment.Equity.ToString();

@@ -10,7 +10,7 @@ using System.ComponentModel;
 using System.Data;
 using Finisar.SQLite;
 using System.Linq;
-using 심 = CommonFrontEnd.Model.ScripHelpZALVITROModel;
+using CommonFrontEnd.Model;
 
 namespace 슥
 {
@@ -22,7 +22,7 @@ namespace 슥
         /// new instance replaces both.
         /// </summary>
         public static DataAccessLayer objDataAccessLayer;
-        public static Dictionary<long, 심> objCommodityMaster;
+        public static Dictionary<long, ScripHelpZALVITROModel> objCommodityMaster;
         private string _ProductType;
         private string _Asset;
         private string _Expiry;
@@ -1001,11 +1001,11 @@ namespace 슥
                 string string_Query = b.wn.슴쌑();
                 // The dictionary is replaced before the query runs, so a failed read leaves an
                 // empty or partial master rather than the previous one.
-                objCommodityMaster = new Dictionary<long, 심>();
+                objCommodityMaster = new Dictionary<long, ScripHelpZALVITROModel>();
                 SQLiteDataReader myReader = objDataAccessLayer.ExecuteDataReader(0, string_Query, CommandType.Text, null);
                 while (myReader.Read())
                 {
-                    심 objBibhag = new 심();
+                    ScripHelpZALVITROModel objBibhag = new ScripHelpZALVITROModel();
                     objBibhag.ScripCode = Convert.ToInt32(myReader[b.wn.싉싷()]);
                     objBibhag.ExchangeCode = myReader[b.wn.슴슰()].ToString();
                     objBibhag.ScripId = myReader[b.wn.싉승()].ToString();

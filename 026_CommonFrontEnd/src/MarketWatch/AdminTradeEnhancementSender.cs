@@ -6,7 +6,7 @@ using System;
 namespace MarketWatch
 {
     // The login session (MarketWatch.Shared.SessionData) read under another name.
-    using MainWindow = MarketWatch.Shared.SessionData;
+    using SessionData = MarketWatch.Shared.SessionData;
     class AdminTradeEnhancementSender
     {
         private IRequestProcessor tradeProcessor;
@@ -23,13 +23,13 @@ namespace MarketWatch
             switch (MessageType)
             {
                 case 1095:
-                    MainWindow.GETInstance.RequestedMessage = 1095;
+                    SessionData.GETInstance.RequestedMessage = 1095;
                     break;
                 case 1080:
-                    MainWindow.GETInstance.RequestedMessage = 1080;
+                    SessionData.GETInstance.RequestedMessage = 1080;
                     break;
                 default:
-                    MainWindow.GETInstance.RequestedMessage = 0;
+                    SessionData.GETInstance.RequestedMessage = 0;
                     break;
             }            
             EBaseTradeRequest eTradeRequest = tradeProcessor.Convert(tradeRequest);
@@ -42,7 +42,7 @@ namespace MarketWatch
         /// </summary>
         public void SendRequest(TradeRequest tradeRequest, int MessageType = 0)
         {
-            MainWindow.GETInstance.RequestedMessage = 1080;
+            SessionData.GETInstance.RequestedMessage = 1080;
 
             ETradeEnhancementQueryRequest oTradeEnhancementQueryRequest = new ETradeEnhancementQueryRequest();
             oTradeEnhancementQueryRequest.Hour = tradeRequest.Hour;

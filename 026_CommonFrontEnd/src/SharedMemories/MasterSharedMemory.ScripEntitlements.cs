@@ -13,7 +13,7 @@ using CommonFrontEnd.Model.Admin;
 namespace CommonFrontEnd.SharedMemories
 {
     // The login session (MarketWatch.Shared.SessionData) read under another name.
-    using MainWindow = MarketWatch.Shared.SessionData;
+    using SessionData = MarketWatch.Shared.SessionData;
     #region public methods, properties
     public static partial class MasterSharedMemory
     {
@@ -174,7 +174,7 @@ namespace CommonFrontEnd.SharedMemories
             // Trader ids are compared as strings. Only the first matching record is used.
             foreach (KeyValuePair<Int32, TraderEntitlementModel> kvpTE in objTraderEntitlementDictBase)
             {
-                if (kvpTE.Value.TraderId == MainWindow.GETInstance.TraderId.ToString())
+                if (kvpTE.Value.TraderId == SessionData.GETInstance.TraderId.ToString())
                 {
                     UtilityTradeEntitlementParameters.FourLAllow = kvpTE.Value.FourLAllow;
                     UtilityTradeEntitlementParameters.SixLAllow = kvpTE.Value.SixLAllow;
@@ -190,7 +190,7 @@ namespace CommonFrontEnd.SharedMemories
             {
                 // The member-level key uses the member id. The trader-level key below uses the
                 // trader id with a different level token.
-                KeyValuePair<String, Int32> kvpMemberEntitlementLevel = new KeyValuePair<string, int>(CharEncryption.쏳쏣(), (Int32)MainWindow.GETInstance.MemberId);
+                KeyValuePair<String, Int32> kvpMemberEntitlementLevel = new KeyValuePair<string, int>(CharEncryption.쏳쏣(), (Int32)SessionData.GETInstance.MemberId);
                 KeyValuePair<String, Int32> kvpTraderEntitlementLevel;
                 // The member record is optional. Without it, the member values stay at their
                 // defaults.
@@ -228,7 +228,7 @@ namespace CommonFrontEnd.SharedMemories
                     }
                 }
 
-                kvpTraderEntitlementLevel = new KeyValuePair<string, int>(CharEncryption.싧쌅(), (Int32)MainWindow.GETInstance.TraderId);
+                kvpTraderEntitlementLevel = new KeyValuePair<string, int>(CharEncryption.싧쌅(), (Int32)SessionData.GETInstance.TraderId);
                 if (objScripEntitlementDictBase.Keys.Contains(kvpTraderEntitlementLevel))
                 {
                     ScripEntitlementModel tmpTraderSEModel = objScripEntitlementDictBase[kvpTraderEntitlementLevel];
@@ -356,7 +356,7 @@ namespace CommonFrontEnd.SharedMemories
             // failure does not skip it.
             foreach (KeyValuePair<Int32, TraderEntitlementModel> kvpTE in objTraderEntitlementDictBase)
             {
-                if (kvpTE.Value.TraderId == MainWindow.GETInstance.TraderId.ToString())
+                if (kvpTE.Value.TraderId == SessionData.GETInstance.TraderId.ToString())
                 {
                     // A null branch leaves the previous value in place.
                     if (kvpTE.Value.Branch != null) UtilityTradeEntitlementParameters.Branch = kvpTE.Value.Branch;

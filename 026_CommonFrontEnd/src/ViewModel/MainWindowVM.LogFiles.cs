@@ -14,7 +14,7 @@ using CommonFrontEnd.SharedMemories;
 namespace CommonFrontEnd.ViewModel
 {
     // The login session (MarketWatch.Shared.SessionData) read under another name.
-    using SX = MarketWatch.Shared.SessionData;
+    using SessionData = MarketWatch.Shared.SessionData;
     public sealed partial class MainWindowVM : BaseViewModel, INotifyPropertyChanged
 	{
 		#region Inst Logging
@@ -52,15 +52,15 @@ namespace CommonFrontEnd.ViewModel
 
 				var Files1 = new FileInfo[1000];
 
-				if (SX.GETInstance.IsInstTerminal)
+				if (SessionData.GETInstance.IsInstTerminal)
 				{
 					// Ids are padded to fixed widths (5 and 3 digits) so every matching name has
 					// the same length. This keeps the sequence digits at the fixed offset read
 					// below.
-					Files1 = InstFolder.GetFiles(b.wn.싇싻() + SX.GETInstance.InstId.ToString().PadLeft(5, '0') + b.wn.쌢슮() + SX.GETInstance.DealerId.ToString().PadLeft(3, '0') + b.wn.싇쌡());
+					Files1 = InstFolder.GetFiles(b.wn.싇싻() + SessionData.GETInstance.InstId.ToString().PadLeft(5, '0') + b.wn.쌢슮() + SessionData.GETInstance.DealerId.ToString().PadLeft(3, '0') + b.wn.싇쌡());
 				}
 				else
-					Files1 = InstFolder.GetFiles(b.wn.싇싶() + SX.GETInstance.MemberId.ToString().PadLeft(5, '0') + b.wn.쌢슮() + SX.GETInstance.TraderId.ToString().PadLeft(3, '0') + b.wn.싇쌡());
+					Files1 = InstFolder.GetFiles(b.wn.싇싶() + SessionData.GETInstance.MemberId.ToString().PadLeft(5, '0') + b.wn.쌢슮() + SessionData.GETInstance.TraderId.ToString().PadLeft(3, '0') + b.wn.싇쌡());
 
 				string lastfileName = b.wn.슱();
 				if (Files1.Count() > 0)
@@ -144,10 +144,10 @@ namespace CommonFrontEnd.ViewModel
                         {
 							if (instsequenceflag)
 							{
-								if (SX.GETInstance.IsInstTerminal)
-									inst = String.Format(b.wn.싇슫(), SX.GETInstance.InstId.ToString().PadLeft(5, '0'), SX.GETInstance.DealerId.ToString().PadLeft(3, '0'), instsequencenumber.ToString().PadLeft(3, '0'));
+								if (SessionData.GETInstance.IsInstTerminal)
+									inst = String.Format(b.wn.싇슫(), SessionData.GETInstance.InstId.ToString().PadLeft(5, '0'), SessionData.GETInstance.DealerId.ToString().PadLeft(3, '0'), instsequencenumber.ToString().PadLeft(3, '0'));
 								else
-									inst = String.Format(b.wn.싇슯(), SX.GETInstance.MemberId.ToString().PadLeft(5, '0'), SX.GETInstance.TraderId.ToString().PadLeft(3, '0'), instsequencenumber.ToString().PadLeft(3, '0'));
+									inst = String.Format(b.wn.싇슯(), SessionData.GETInstance.MemberId.ToString().PadLeft(5, '0'), SessionData.GETInstance.TraderId.ToString().PadLeft(3, '0'), instsequencenumber.ToString().PadLeft(3, '0'));
 
 								InstFolder = new DirectoryInfo(
 									Path.Combine(Environment.CurrentDirectory, b.wn.싇싆()) +
@@ -194,10 +194,10 @@ namespace CommonFrontEnd.ViewModel
 								}
 								else
 								{
-									if (SX.GETInstance.IsInstTerminal)
-										inst = String.Format(b.wn.싇슫(), SX.GETInstance.InstId.ToString().PadLeft(5, '0'), SX.GETInstance.DealerId.ToString().PadLeft(3, '0'), instsequencenumber.ToString().PadLeft(3, '0'));
+									if (SessionData.GETInstance.IsInstTerminal)
+										inst = String.Format(b.wn.싇슫(), SessionData.GETInstance.InstId.ToString().PadLeft(5, '0'), SessionData.GETInstance.DealerId.ToString().PadLeft(3, '0'), instsequencenumber.ToString().PadLeft(3, '0'));
 									else
-										inst = String.Format(b.wn.싇슯(), SX.GETInstance.MemberId.ToString().PadLeft(5, '0'), SX.GETInstance.TraderId.ToString().PadLeft(3, '0'), instsequencenumber.ToString().PadLeft(3, '0'));
+										inst = String.Format(b.wn.싇슯(), SessionData.GETInstance.MemberId.ToString().PadLeft(5, '0'), SessionData.GETInstance.TraderId.ToString().PadLeft(3, '0'), instsequencenumber.ToString().PadLeft(3, '0'));
 
 
 									InstFolder = new DirectoryInfo(
@@ -262,7 +262,7 @@ namespace CommonFrontEnd.ViewModel
                         {
                             if ((oTradeUMS.Segment == b.wn.슶쌞() || oTradeUMS.Segment == b.wn.쌛싎()) && oTradeUMS.OrderType == b.wn.싎싧())
                             {
-                                TradeFileName = String.Format(b.wn.싇쌉(), CommonFrontEnd.Common.CommonFunctions.GetDate().ToString(b.wn.슻싩()), SX.GETInstance.TraderId.ToString().PadLeft(3, '0'));
+                                TradeFileName = String.Format(b.wn.싇쌉(), CommonFrontEnd.Common.CommonFunctions.GetDate().ToString(b.wn.슻싩()), SessionData.GETInstance.TraderId.ToString().PadLeft(3, '0'));
                                 TradeDateFolder = new DirectoryInfo(Path.GetFullPath(Path.Combine(Environment.CurrentDirectory, b.wn.싇싍()) + datefolderformame + b.wn.쌢십()));
                                 var directoryName = Path.GetDirectoryName(TradeDateFolder.ToString());
                                 if (!Directory.Exists(directoryName))
@@ -322,7 +322,7 @@ namespace CommonFrontEnd.ViewModel
                             else
                             {
                                 //New logging for allTrade
-                                TradeFileName = String.Format(b.wn.싇쌇(), CommonFrontEnd.Common.CommonFunctions.GetDate().ToString(b.wn.슻싩()), SX.GETInstance.TraderId.ToString().PadLeft(3, '0'));
+                                TradeFileName = String.Format(b.wn.싇쌇(), CommonFrontEnd.Common.CommonFunctions.GetDate().ToString(b.wn.슻싩()), SessionData.GETInstance.TraderId.ToString().PadLeft(3, '0'));
                                 TradeFolder = new DirectoryInfo(Path.GetFullPath(Path.Combine(Environment.CurrentDirectory, b.wn.싇슿()) + datefolderformame + b.wn.쌢십()));
                                 var directoryName = Path.GetDirectoryName(TradeFolder.ToString());
                                 if (!Directory.Exists(directoryName))
@@ -409,12 +409,12 @@ namespace CommonFrontEnd.ViewModel
 
                         if (싥싹 == null)
                         {
-                            if (SX.GETInstance.IsInstTerminal)
+                            if (SessionData.GETInstance.IsInstTerminal)
                             {
-                                TradeFileName = String.Format(b.wn.싇싷(), SX.GETInstance.InstId, SX.GETInstance.DealerId.ToString().PadLeft(3, '0'), folderdate.Date.ToString(b.wn.슻싂()), folderdate.Date.ToString(b.wn.슻쌒()));
+                                TradeFileName = String.Format(b.wn.싇싷(), SessionData.GETInstance.InstId, SessionData.GETInstance.DealerId.ToString().PadLeft(3, '0'), folderdate.Date.ToString(b.wn.슻싂()), folderdate.Date.ToString(b.wn.슻쌒()));
                             }
                             else
-                                TradeFileName = String.Format(b.wn.싇싷(), SX.GETInstance.MemberId, SX.GETInstance.TraderId.ToString().PadLeft(3, '0'), folderdate.Date.ToString(b.wn.슻싂()), folderdate.Date.ToString(b.wn.슻쌒()));
+                                TradeFileName = String.Format(b.wn.싇싷(), SessionData.GETInstance.MemberId, SessionData.GETInstance.TraderId.ToString().PadLeft(3, '0'), folderdate.Date.ToString(b.wn.슻싂()), folderdate.Date.ToString(b.wn.슻쌒()));
                             TradeFolder = new DirectoryInfo(Path.GetFullPath(Path.Combine(Environment.CurrentDirectory, b.wn.싇승()) + datefolderformame + b.wn.쌢십()));
                             var directoryName = Path.GetDirectoryName(TradeFolder.ToString());
                             if (!Directory.Exists(directoryName))
@@ -484,8 +484,8 @@ namespace CommonFrontEnd.ViewModel
 						if (싥십 == null)
                         {
                             TradeFileName = String.Format(b.wn.싇싞(), folderdate.Date.ToString(b.wn.슻싂()),
-                            folderdate.Date.ToString(b.wn.슻쌒()), SX.GETInstance.TodaysDateTime.ToString(b.wn.슻식()),
-                            SX.GETInstance.MemberId, SX.GETInstance.TraderId.ToString().PadLeft(3, '0'));
+                            folderdate.Date.ToString(b.wn.슻쌒()), SessionData.GETInstance.TodaysDateTime.ToString(b.wn.슻식()),
+                            SessionData.GETInstance.MemberId, SessionData.GETInstance.TraderId.ToString().PadLeft(3, '0'));
 
                             TradeFolder = new DirectoryInfo(Path.GetFullPath(Path.Combine(Environment.CurrentDirectory, b.wn.싇싵()) + datefolderformame + b.wn.쌢십()));
                             var directoryName = Path.GetDirectoryName(TradeFolder.ToString());
@@ -608,7 +608,7 @@ namespace CommonFrontEnd.ViewModel
 
 				if (File.Exists(Path.GetFullPath(Path.Combine(Environment.CurrentDirectory, b.wn.슻싢(), itefilename))))
 				{
-					indatetime = SX.GETInstance.TodaysDateTime.ToString(b.wn.슻쌂());
+					indatetime = SessionData.GETInstance.TodaysDateTime.ToString(b.wn.슻쌂());
 					itemsArr = File.ReadAllLines(Path.GetFullPath(Path.Combine(Environment.CurrentDirectory, b.wn.슻싢(), itefilename)).ToString()).ToList();
 
 					if (itemsArr.Count > 0)
@@ -651,7 +651,7 @@ namespace CommonFrontEnd.ViewModel
 				if (BlockDealScrip == null || BlockDealScrip.Count == 0) return;
 
 				string datetoday = string.Empty;
-				datetoday = SX.GETInstance.TodaysDateTime.ToString(b.wn.슻쌂());
+				datetoday = SessionData.GETInstance.TodaysDateTime.ToString(b.wn.슻쌂());
 				String itefilename = String.Empty;
 				itefilename = b.wn.싇쌏();
 

@@ -5,7 +5,7 @@ using System.Windows;
 namespace CommonFrontEnd.Model.Trade
 {
     // The login session (MarketWatch.Shared.SessionData) read under another name.
-    using MainWindow = MarketWatch.Shared.SessionData;
+    using SessionData = MarketWatch.Shared.SessionData;
     /// <summary>
     /// Plain data holder for one instrument's position with no change notification; the SW-suffixed
     /// fields are separate totals alongside the per-row figures and are not computed here.
@@ -104,7 +104,7 @@ namespace CommonFrontEnd.Model.Trade
                 // A short client code is resolved only when the client master dictionary is loaded
                 // and non-empty and the main window's role is Trader or InstDealer; in every other
                 // case shortClientID is cleared to an empty string.
-                if (CommonFrontEnd.SharedMemories.MasterSharedMemory.objClientMasterDict != null && CommonFrontEnd.SharedMemories.MasterSharedMemory.objClientMasterDict.Count > 0 && (MainWindow.GETInstance.Role == Common.Enumerations.Role.Trader.ToString() || MainWindow.GETInstance.Role == Common.Enumerations.Role.InstDealer.ToString()))
+                if (CommonFrontEnd.SharedMemories.MasterSharedMemory.objClientMasterDict != null && CommonFrontEnd.SharedMemories.MasterSharedMemory.objClientMasterDict.Count > 0 && (SessionData.GETInstance.Role == Common.Enumerations.Role.Trader.ToString() || SessionData.GETInstance.Role == Common.Enumerations.Role.InstDealer.ToString()))
                 {
                     // Looks up the master entry whose CompleteClientId equals the new value; when
                     // no entry matches, FirstOrDefault returns a default pair whose Value is null,

@@ -11,7 +11,7 @@ using System.Windows;
 namespace CommonFrontEnd.Processor.Auction
 {
     // The login session (MarketWatch.Shared.SessionData) read under another name.
-    using AboutUs = MarketWatch.Shared.SessionData;
+    using SessionData = MarketWatch.Shared.SessionData;
     /// <summary>
     /// Applies the exchange's reply to the auction login and starts the follow-up downloads.
     /// </summary>
@@ -34,7 +34,7 @@ namespace CommonFrontEnd.Processor.Auction
 
                 if (UtilityAuctionDetails.GetInstance.IsAuctionConnected)
                 {
-                    AboutUs.GETInstance.IsAuctionLogin = true;
+                    SessionData.GETInstance.IsAuctionLogin = true;
                     AdminTradeViewVM.btnAuctionConnectEnability = false;
                     // The reverse auction scrip download is requested as soon as the auction side
                     // is connected.
@@ -51,9 +51,9 @@ namespace CommonFrontEnd.Processor.Auction
                 // connection is also up.
                 if (UtilityAuctionDetails.GetInstance.IsMapsConnected == (int)eAuctionMapsConnection.CONNECTED)
                 {
-                    if (AboutUs.GETInstance.Role == Role.Admin.ToString())
+                    if (SessionData.GETInstance.Role == Role.Admin.ToString())
                     {
-                        AboutUs.GETInstance.IsAuctionLogin = true;
+                        SessionData.GETInstance.IsAuctionLogin = true;
                         _AuctionOrderRequestProcessor.ProcessRequest(PacketFields.AuctionRequestCodes._ReverseAuction);
                     }
                 }
@@ -69,7 +69,7 @@ namespace CommonFrontEnd.Processor.Auction
 
                 // The reply text is shown only if the user was not already logged in to the
                 // auction, which avoids a popup after an earlier successful login.
-                if (!(AboutUs.GETInstance.IsAuctionLogin)) MessageBox.Show(oEBaseReply.ReplyText_ca, ResourceStrings.BP_IARF4(), MessageBoxButton.OK, MessageBoxImage.Asterisk);
+                if (!(SessionData.GETInstance.IsAuctionLogin)) MessageBox.Show(oEBaseReply.ReplyText_ca, ResourceStrings.BP_IARF4(), MessageBoxButton.OK, MessageBoxImage.Asterisk);
                 // Any open personal download progress window is hidden, because no download
                 // follows a failed login.
                 PersonalDownloadProgessWindow pdpw = Application.Current.Windows.OfType<PersonalDownloadProgessWindow>().FirstOrDefault();

@@ -17,7 +17,7 @@ using System.Windows;
 namespace CommonFrontEnd.Processor.Auction
 {
     // The login session (MarketWatch.Shared.SessionData) read under another name.
-    using AboutUs = MarketWatch.Shared.SessionData;
+    using SessionData = MarketWatch.Shared.SessionData;
     // The personal download's totals over all segments, read under another name.
     using IdexGlobal = CommonFrontEnd.Global.GlobalDataSource;
     /// <summary>
@@ -94,7 +94,7 @@ namespace CommonFrontEnd.Processor.Auction
                 }
                 else if (nMsgCodde == (int)PacketFields.MsgCode.RecAmendOrder)
                 {
-                    ViewModel.MainWindowVM.objLogOnStatus[AboutUs.GETInstance.SegmentIndex].RetOrdersDwnldCount += ScripDetailUMS.NoOfRecords_l;
+                    ViewModel.MainWindowVM.objLogOnStatus[SessionData.GETInstance.SegmentIndex].RetOrdersDwnldCount += ScripDetailUMS.NoOfRecords_l;
                     IdexGlobal.GetInstance.ReturnOrdersCount += ScripDetailUMS.NoOfRecords_l;
                 }
 

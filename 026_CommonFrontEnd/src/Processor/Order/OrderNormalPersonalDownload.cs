@@ -21,7 +21,7 @@ using System.Windows.Input;
 namespace CommonFrontEnd.Processor.Order
 {
     // The login session (MarketWatch.Shared.SessionData) read under another name.
-    using GLOBALMemoryCache = MarketWatch.Shared.SessionData;
+    using SessionData = MarketWatch.Shared.SessionData;
     // The personal download's totals over all segments, read under another name.
     using MCXRegionSettings = CommonFrontEnd.Global.GlobalDataSource;
     using Limit = CommonFrontEnd.SharedMemories.Limit;
@@ -102,13 +102,13 @@ namespace CommonFrontEnd.Processor.Order
                     eOrderNomralUMS = newChange as EOrderNomralUMS;
                     // Counters grow by the NoOfRecords the exchange reports, not by the number of
                     // groups actually processed, so the two can differ.
-                    MainWindowVM.objLogOnStatus[GLOBALMemoryCache.GETInstance.SegmentIndex].OrdersDwnldCount += (int)eOrderNomralUMS.NoOfRecords;
+                    MainWindowVM.objLogOnStatus[SessionData.GETInstance.SegmentIndex].OrdersDwnldCount += (int)eOrderNomralUMS.NoOfRecords;
                     MCXRegionSettings.GetInstance.NormalOrdersCount += (int)eOrderNomralUMS.NoOfRecords;
                 }
                 else if (tokenNo == (int)MCXHeaderTokens.ReturnDownload)
                 {
                     eOrderNomralUMS = newChange as EOrderRetUMS;
-                    MainWindowVM.objLogOnStatus[GLOBALMemoryCache.GETInstance.SegmentIndex].RetOrdersDwnldCount += (int)eOrderNomralUMS.NoOfRecords;
+                    MainWindowVM.objLogOnStatus[SessionData.GETInstance.SegmentIndex].RetOrdersDwnldCount += (int)eOrderNomralUMS.NoOfRecords;
                     MCXRegionSettings.GetInstance.ReturnOrdersCount += (int)eOrderNomralUMS.NoOfRecords;
                 }
 
@@ -145,7 +145,7 @@ namespace CommonFrontEnd.Processor.Order
 
                             // Every record in this download is flagged as BOW whenever a BOW
                             // session is logged in, regardless of the record itself.
-                            if (GLOBALMemoryCache.GETInstance.IsBOWLoggedIN)
+                            if (SessionData.GETInstance.IsBOWLoggedIN)
                             {
                                 oModel.IsBOWOrder = true;
                             }
@@ -196,12 +196,12 @@ namespace CommonFrontEnd.Processor.Order
                                     oModel.SliceID = CommonFunctions.GenerateSliceID(eOrderNomralUMSGrp.OrderTag);
                                 }
                             }
-                            else if(eOrderNomralUMSGrp.OrderTag > GLOBALMemoryCache.GETInstance.MaxMessageTag)
+                            else if(eOrderNomralUMSGrp.OrderTag > SessionData.GETInstance.MaxMessageTag)
                             {
                                 // Keeps MaxMessageTag at or above every plain tag seen, so newly
                                 // issued tags do not reuse a downloaded one; sliced and
                                 // institutional tags never update it.
-                                GLOBALMemoryCache.GETInstance.MaxMessageTag = eOrderNomralUMSGrp.OrderTag;
+                                SessionData.GETInstance.MaxMessageTag = eOrderNomralUMSGrp.OrderTag;
                             }
 
                             if (tokenNo == (int)MCXHeaderTokens.NormalDownload)

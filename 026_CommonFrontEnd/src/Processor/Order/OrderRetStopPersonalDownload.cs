@@ -20,7 +20,7 @@ using BroadcastMaster;
 namespace CommonFrontEnd.Processor.Order
 {
     // The login session (MarketWatch.Shared.SessionData) read under another name.
-    using GLOBALMemoryCache = MarketWatch.Shared.SessionData;
+    using SessionData = MarketWatch.Shared.SessionData;
     // The personal download's totals over all segments, read under another name.
     using MCXRegionSettings = CommonFrontEnd.Global.GlobalDataSource;
     using Limit = CommonFrontEnd.SharedMemories.Limit;
@@ -94,13 +94,13 @@ namespace CommonFrontEnd.Processor.Order
                    eOrderStoplossUMS = newChange as EOrderRetStopLossUMS;
                    // A reply of the wrong type becomes null after the cast, so this line throws
                    // and the reply is dropped.
-                   MainWindowVM.objLogOnStatus[GLOBALMemoryCache.GETInstance.SegmentIndex].RetSLOrdersDwnldCount += (int)eOrderStoplossUMS.NoOfRecords;
+                   MainWindowVM.objLogOnStatus[SessionData.GETInstance.SegmentIndex].RetSLOrdersDwnldCount += (int)eOrderStoplossUMS.NoOfRecords;
                    MCXRegionSettings.GetInstance.ReturnStopLossOrdersCount += (int)eOrderStoplossUMS.NoOfRecords;
                }
                else if (tokenNo == (int)MCXHeaderTokens.StopLossDownload)
                {
                    eOrderStoplossUMS = newChange as EOrderStopLossUMS;
-                   MainWindowVM.objLogOnStatus[GLOBALMemoryCache.GETInstance.SegmentIndex].StopLossDwnldCount += (int)eOrderStoplossUMS.NoOfRecords;
+                   MainWindowVM.objLogOnStatus[SessionData.GETInstance.SegmentIndex].StopLossDwnldCount += (int)eOrderStoplossUMS.NoOfRecords;
                    MCXRegionSettings.GetInstance.StopLossOrdersCount += (int)eOrderStoplossUMS.NoOfRecords;
                }
 
@@ -133,8 +133,8 @@ namespace CommonFrontEnd.Processor.Order
                                }
                            }
                            // A record tag may raise MaxMessageTag here regardless of its range.
-                           if (eOrderStoplossUMSGrp.OrderTag > GLOBALMemoryCache.GETInstance.MaxMessageTag)
-                               GLOBALMemoryCache.GETInstance.MaxMessageTag = eOrderStoplossUMSGrp.OrderTag;
+                           if (eOrderStoplossUMSGrp.OrderTag > SessionData.GETInstance.MaxMessageTag)
+                               SessionData.GETInstance.MaxMessageTag = eOrderStoplossUMSGrp.OrderTag;
 
                            if (tokenNo == (int)MCXHeaderTokens.ReturnStopLossDownload)
                            {
@@ -147,7 +147,7 @@ namespace CommonFrontEnd.Processor.Order
                                oMdl.IsStopLossOrder = true;
                            }
 
-                           if (GLOBALMemoryCache.GETInstance.IsBOWLoggedIN)
+                           if (SessionData.GETInstance.IsBOWLoggedIN)
                            {
                                oMdl.IsBOWOrder = true;
                            }

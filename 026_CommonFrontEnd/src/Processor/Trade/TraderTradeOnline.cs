@@ -20,7 +20,7 @@ using MarketWatch;
 namespace CommonFrontEnd.Processor.Trade
 {
     // The login session (MarketWatch.Shared.SessionData) read under another name.
-    using MainWindow = MarketWatch.Shared.SessionData;
+    using SessionData = MarketWatch.Shared.SessionData;
     #region Trader Personal Download
     public class TraderTradePersonalDownload : IRequestProcessor, IResponseProcessor
     {
@@ -79,7 +79,7 @@ namespace CommonFrontEnd.Processor.Trade
             ProcessTrades(oEBaseTraderTradeReply);
             tradeUMS = ProcessRawResponse(oEBaseTraderTradeReply, (int)MessageTypes.TRADER_OFFLINE_TRADE_REPLY);
             // Limits are validated against the downloaded trade only when not logged in to BOW.
-            if (MainWindow.GETInstance.IsBOWLoggedIN == false)
+            if (SessionData.GETInstance.IsBOWLoggedIN == false)
             {
                 CommonFunctions.ValidateLimit("limits", 0, SharedMemories.Limit.TRDDNLD, CommonFunctions.GetSegmentID(tradeUMS.ScripCode), tradeUMS);
             }
@@ -116,7 +116,7 @@ namespace CommonFrontEnd.Processor.Trade
                     // Under BOW with trade sync on, only pending orders take the quantity and
                     // value; in every other case the order takes them whatever its status, for a
                     // trade not seen before.
-                    if (MainWindow.GETInstance.IsBOWLoggedIN && AdminTradeViewVM.BowTradeSyncFlag)
+                    if (SessionData.GETInstance.IsBOWLoggedIN && AdminTradeViewVM.BowTradeSyncFlag)
                     {
                         if (MemoryManager.OrderDictionary[orderMemoryKey].InternalOrderStatus == OrderExecutionStatus.Pending.ToString())
                         {
@@ -139,7 +139,7 @@ namespace CommonFrontEnd.Processor.Trade
             if (tradeUMS.OrderType != OrderTypes.AUCTION)
             {
                 UtilityTradeDetails.Onlinetrade = false;
-                if(!MainWindow.GETInstance.IsBOWLoggedIN)
+                if(!SessionData.GETInstance.IsBOWLoggedIN)
                     CommonFunctions.ScreenUpdate(() => MainWindowVM.WriteLogFiles("OfflineTradeDownload", tradeUMS));
             }
         }
@@ -186,7 +186,7 @@ namespace CommonFrontEnd.Processor.Trade
                 //update the current dictionary
                 MemoryManager.TradeMemoryConDict.TryAdd(MemoryManager.TradeMemoryConDict.Count, oTradeUMS);
 
-                if (oTradeUMS.IsInstTrade && MainWindow.GETInstance.IsBOWLoggedIN)
+                if (oTradeUMS.IsInstTrade && SessionData.GETInstance.IsBOWLoggedIN)
                 {
                     // The trade's index is the dictionary count less one, which is the entry just
                     // added, assuming no other thread added in between.
@@ -231,7 +231,7 @@ namespace CommonFrontEnd.Processor.Trade
                 }
             }
             else if (isAdded && MemoryManager.OrderDictionary.ContainsKey(orderMemoryKey) && MemoryManager.OrderDictionary[orderMemoryKey].InternalOrderStatus == OrderExecutionStatus.Pending.ToString()
-                  && MainWindow.GETInstance.IsBOWLoggedIN && AdminTradeViewVM.BowTradeSyncFlag)
+                  && SessionData.GETInstance.IsBOWLoggedIN && AdminTradeViewVM.BowTradeSyncFlag)
             {
                 MemoryManager.OrderDictionary[orderMemoryKey].TradedQty += oTradeUMS.LastQty;
                 MemoryManager.OrderDictionary[orderMemoryKey].NetOrderValue += (oTradeUMS.LastQty * oTradeUMS.Rate);
@@ -266,7 +266,7 @@ namespace CommonFrontEnd.Processor.Trade
 
                 CommonFunctions.ScreenUpdate(() =>
                 {
-                if (oTradeUMS.IsInstTrade && MainWindow.GETInstance.IsBOWLoggedIN)
+                if (oTradeUMS.IsInstTrade && SessionData.GETInstance.IsBOWLoggedIN)
                 {
                     int splitid = CommonFunctions.GetSplitID(oTradeUMS.TransactionTag);
                     long InstructionPrice = 0;

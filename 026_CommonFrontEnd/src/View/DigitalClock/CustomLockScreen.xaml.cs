@@ -6,7 +6,7 @@ using System.Windows.Input;
 namespace CommonFrontEnd.View.DigitalClock
 {
     // The login session (MarketWatch.Shared.SessionData) read under another name.
-    using Configurations = MarketWatch.Shared.SessionData;
+    using SessionData = MarketWatch.Shared.SessionData;
     public partial class CustomLockScreen : Window
     {
         public CustomLockScreen()
@@ -17,8 +17,8 @@ namespace CommonFrontEnd.View.DigitalClock
 
             // The info line shows institution and dealer ids on an institutional terminal, and
             // member and trader ids otherwise.
-            if (Configurations.GETInstance.IsInstTerminal) tbkLockInfo.Text = widget.system.LockInfoPrefix + Configurations.GETInstance.InstId + widget.system.LockInfoSeparator + Configurations.GETInstance.DealerId;
-            else tbkLockInfo.Text = widget.system.LockInfoPrefix + Configurations.GETInstance.MemberId + widget.system.LockInfoSeparator + Configurations.GETInstance.TraderId;
+            if (SessionData.GETInstance.IsInstTerminal) tbkLockInfo.Text = widget.system.LockInfoPrefix + SessionData.GETInstance.InstId + widget.system.LockInfoSeparator + SessionData.GETInstance.DealerId;
+            else tbkLockInfo.Text = widget.system.LockInfoPrefix + SessionData.GETInstance.MemberId + widget.system.LockInfoSeparator + SessionData.GETInstance.TraderId;
             WindowStartupLocation = WindowStartupLocation.CenterScreen;
         }
 
@@ -34,7 +34,7 @@ namespace CommonFrontEnd.View.DigitalClock
         {
             // Unlocking needs an exact, case-sensitive match; an empty box passes only when the
             // stored password is empty too.
-            if (pwbLockScreen.Password == Configurations.GETInstance.DecryptedPassword)
+            if (pwbLockScreen.Password == SessionData.GETInstance.DecryptedPassword)
             {
                 // The backdrop is closed first; its own Closing handler fades it out before it
                 // really closes.

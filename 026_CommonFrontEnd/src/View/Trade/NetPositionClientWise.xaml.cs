@@ -9,7 +9,7 @@ using System.Windows.Input;
 namespace CommonFrontEnd.View.Trade
 {
     // The login session (MarketWatch.Shared.SessionData) read under another name.
-    using UserLoginDetails = MarketWatch.Shared.SessionData;
+    using SessionData = MarketWatch.Shared.SessionData;
     /// <summary>
     /// Interaction logic for NetPositionClientWise.xaml
     /// </summary>
@@ -30,9 +30,9 @@ namespace CommonFrontEnd.View.Trade
             this.SourceInitialized += (sender, args) => WindowExtensions.FixWindow(this);
 
             // Roles other than administrator, broker or dealer leave all columns as declared.
-            if (!string.IsNullOrEmpty(UserLoginDetails.GETInstance.Role))
+            if (!string.IsNullOrEmpty(SessionData.GETInstance.Role))
             {
-                if (UserLoginDetails.GETInstance.Role.ToLower() == StaticStrings.Administrator)
+                if (SessionData.GETInstance.Role.ToLower() == StaticStrings.Administrator)
                 {
                     foreach (var item in dgBeParticipantWise.Columns)
                     {
@@ -46,7 +46,7 @@ namespace CommonFrontEnd.View.Trade
                         }
                     }
                 }
-                else if (UserLoginDetails.GETInstance.Role.ToLower() == StaticStrings.Broker || UserLoginDetails.GETInstance.Role.ToLower() == StaticStrings.Dealer)
+                else if (SessionData.GETInstance.Role.ToLower() == StaticStrings.Broker || SessionData.GETInstance.Role.ToLower() == StaticStrings.Dealer)
                 {
                     foreach (var item in dgBeParticipantWise.Columns)
                     {

@@ -1,7 +1,7 @@
 namespace CommonFrontEnd.View.Trade
 {
     // The login session (MarketWatch.Shared.SessionData) read under another name.
-    using Configurations = MarketWatch.Shared.SessionData;
+    using SessionData = MarketWatch.Shared.SessionData;
     using System;
     using System.ComponentModel;
     using System.Windows;
@@ -23,11 +23,11 @@ namespace CommonFrontEnd.View.Trade
 
             // Columns are switched only when a role is set; with a null or empty role the grid
             // keeps the visibility given in the markup.
-            if(!string.IsNullOrEmpty(Configurations.GETInstance.Role))
+            if(!string.IsNullOrEmpty(SessionData.GETInstance.Role))
             {
                 // The role is matched after ToLower, so "Admin" and "ADMIN" both count, but the
                 // headers below must match exactly, case included.
-                if(Configurations.GETInstance.Role.ToLower() == "admin")
+                if(SessionData.GETInstance.Role.ToLower() == "admin")
                 {
                     // Columns are found by header text, so renaming a header in the markup
                     // silently stops it being shown or hidden here.
@@ -51,7 +51,7 @@ namespace CommonFrontEnd.View.Trade
                         }
                     }
                 }
-                else if (Configurations.GETInstance.Role.ToLower() == "cp" || Configurations.GETInstance.Role.ToLower() == "user")
+                else if (SessionData.GETInstance.Role.ToLower() == "cp" || SessionData.GETInstance.Role.ToLower() == "user")
                 {
                     foreach (DataGridColumn item in dataGrd.Columns)
                     {

@@ -8,7 +8,7 @@ using System.Windows.Input;
 namespace CommonFrontEnd.View.Trade
 {
     // The login session (MarketWatch.Shared.SessionData) read under another name.
-    using UserLoginDetails = MarketWatch.Shared.SessionData;
+    using SessionData = MarketWatch.Shared.SessionData;
     /// <summary>
     /// Interaction logic for Saudas_Admin.xaml
     /// </summary>
@@ -24,11 +24,11 @@ namespace CommonFrontEnd.View.Trade
             this.DataContext = new AdminTradeViewVM();
             SourceInitialized += (sender, args) => WindowExtensions.FixWindow(this);
             // An empty or null role leaves every column as the markup declares it.
-            if (!string.IsNullOrEmpty(UserLoginDetails.GETInstance.Role))
+            if (!string.IsNullOrEmpty(SessionData.GETInstance.Role))
             {
                 // Role is lowered before comparing, so the match holds only if the StaticStrings
                 // values are lower case.
-                if (UserLoginDetails.GETInstance.Role.ToLower() == StaticStrings.Administrator)
+                if (SessionData.GETInstance.Role.ToLower() == StaticStrings.Administrator)
                 {
                     foreach (var item in dgAdminTrade.Columns)
                     {
@@ -44,7 +44,7 @@ namespace CommonFrontEnd.View.Trade
                         }
                     }
                 }
-                else if (UserLoginDetails.GETInstance.Role.ToLower() == StaticStrings.Broker || UserLoginDetails.GETInstance.Role.ToLower() == StaticStrings.Dealer)
+                else if (SessionData.GETInstance.Role.ToLower() == StaticStrings.Broker || SessionData.GETInstance.Role.ToLower() == StaticStrings.Dealer)
                 {
                     foreach (var item in dgAdminTrade.Columns)
                     {

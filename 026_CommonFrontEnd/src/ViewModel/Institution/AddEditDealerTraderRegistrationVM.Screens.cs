@@ -1,7 +1,7 @@
 namespace CommonFrontEnd.ViewModel.Institution
 {
     using CommonFrontEnd.Model.Institution;
-    using GlobalDataCache = MarketWatch.Shared.SessionData;
+    using SessionData = MarketWatch.Shared.SessionData;
 
     // The registration form as the main window's menus prepare it: each names the screen (its
     // Set...View) for the user's role and clears what an earlier use left.
@@ -14,7 +14,7 @@ namespace CommonFrontEnd.ViewModel.Institution
         /// <summary>The institution admin's own registration: new, or his record once registered.</summary>
         public void ResetAdminRegistration()
         {
-            if (GlobalDataCache.GETInstance.IsSelfRegistered) SetEditadminTraderView();
+            if (SessionData.GETInstance.IsSelfRegistered) SetEditadminTraderView();
             else SetAddDealeradminTraderView();
             Clear();
         }
@@ -22,7 +22,7 @@ namespace CommonFrontEnd.ViewModel.Institution
         /// <summary>The admin's own registration: new, or his record once registered.</summary>
         public void AdminRegistrationSettings()
         {
-            if (GlobalDataCache.GETInstance.IsSelfRegistered) SetEditAdminTraderView();
+            if (SessionData.GETInstance.IsSelfRegistered) SetEditAdminTraderView();
             else SetAdminTraderView();
             Clear();
         }

@@ -1,7 +1,7 @@
 namespace CommonFrontEnd.ViewModel.Institution
 {
     // The login session (MarketWatch.Shared.SessionData) read under another name.
-    using GlobalDataCache = MarketWatch.Shared.SessionData;
+    using SessionData = MarketWatch.Shared.SessionData;
     using CommonFrontEnd.Common;
     using CommonFrontEnd.Model.ETIMessageStructure;
     using CommonFrontEnd.Model.Institution;
@@ -64,7 +64,7 @@ namespace CommonFrontEnd.ViewModel.Institution
         /// InstId, converted to uint, so InstId must hold a non-negative number that fits in uint,
         /// or construction throws.
         /// </summary>
-        private uint memberId = GlobalDataCache.GETInstance.Role.ToString().ToLower() == CommonFrontEnd.Common.Enumerations.Role.Admin.ToString().ToLower() ? GlobalDataCache.GETInstance.MemberId : Convert.ToUInt32(GlobalDataCache.GETInstance.InstId);
+        private uint memberId = SessionData.GETInstance.Role.ToString().ToLower() == CommonFrontEnd.Common.Enumerations.Role.Admin.ToString().ToLower() ? SessionData.GETInstance.MemberId : Convert.ToUInt32(SessionData.GETInstance.InstId);
         private string fullName = string.Empty;
         private int selectedIdentifier;
         private string shortName;
@@ -1301,7 +1301,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                 window?.Hide();
                 // After an institution login, closing this screen releases the thread waiting on
                 // the key lock so that login processing can continue.
-                if (GlobalDataCache.GETInstance.IsInstTerminal && GlobalDataCache.GETInstance.IsLoggedIN && INSTAuthenticationProcessor.IsInstAuthResponse)
+                if (SessionData.GETInstance.IsInstTerminal && SessionData.GETInstance.IsLoggedIN && INSTAuthenticationProcessor.IsInstAuthResponse)
                 {
                     INSTAuthenticationProcessor.IsInstAuthResponse = true;
                     FEKeyLock.keyLock.Set();
@@ -1371,10 +1371,10 @@ namespace CommonFrontEnd.ViewModel.Institution
         public void Modify_DealerTrader(DealerTraderModel dealertrader)
         {
             this.Clear();
-            this.FullName = GlobalDataCache.GETInstance.InstName;
-            this.ShortName = GlobalDataCache.GETInstance.ShortName;
-            this.SebiRegNo = GlobalDataCache.GETInstance.SebiRegNo;
-            this.MemberId = GlobalDataCache.GETInstance.Role.ToString().ToLower() == CommonFrontEnd.Common.Enumerations.Role.Admin.ToString().ToLower() ? GlobalDataCache.GETInstance.MemberId : Convert.ToUInt32(GlobalDataCache.GETInstance.InstId);
+            this.FullName = SessionData.GETInstance.InstName;
+            this.ShortName = SessionData.GETInstance.ShortName;
+            this.SebiRegNo = SessionData.GETInstance.SebiRegNo;
+            this.MemberId = SessionData.GETInstance.Role.ToString().ToLower() == CommonFrontEnd.Common.Enumerations.Role.Admin.ToString().ToLower() ? SessionData.GETInstance.MemberId : Convert.ToUInt32(SessionData.GETInstance.InstId);
 
             if (dealertrader != null)
             {
@@ -1387,7 +1387,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                 }
                 else if (dealertrader.UserType == UserType.BoltAdmin)
                 {
-                    if (GlobalDataCache.GETInstance.IsSelfRegistered)
+                    if (SessionData.GETInstance.IsSelfRegistered)
                     {
                         _selectedDealerIdentifier = 1;
                     }
@@ -1634,7 +1634,7 @@ namespace CommonFrontEnd.ViewModel.Institution
             string User = string.Empty;
             string InfoTypeString = string.Empty;
 
-            if (window.EInstName.IsVisible && !GlobalDataCache.GETInstance.IsInstTerminal && string.IsNullOrEmpty(this.FullName))
+            if (window.EInstName.IsVisible && !SessionData.GETInstance.IsInstTerminal && string.IsNullOrEmpty(this.FullName))
             {
                 this.ErrorMessage = Resources.EnterFullName;
                 message = Resources.EmptyFullName;
@@ -1643,7 +1643,7 @@ namespace CommonFrontEnd.ViewModel.Institution
             }
             // On institution terminals the full-name box holds the branch name, so the messages
             // refer to the branch.
-            if (window.EInstName.IsVisible && GlobalDataCache.GETInstance.IsInstTerminal && string.IsNullOrEmpty(this.FullName))
+            if (window.EInstName.IsVisible && SessionData.GETInstance.IsInstTerminal && string.IsNullOrEmpty(this.FullName))
             {
                 this.ErrorMessage = Resources.PleaseEnterBranchName;
                 message = Resources.EmptyBranchName;
@@ -1657,7 +1657,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                 CommonFunctions.WriteIntoInstitueErrorLogFile(ConstantMessages.ErrorLog, Title, message, ticketTag, InfoTypeString, User, ErrorMessage, 0, 0);
                 return;
             }
-            if (window.Dealername.IsVisible && GlobalDataCache.GETInstance.IsInstTerminal && (string.IsNullOrEmpty(this.Dealername) || this.Dealername.All(char.IsWhiteSpace)))
+            if (window.Dealername.IsVisible && SessionData.GETInstance.IsInstTerminal && (string.IsNullOrEmpty(this.Dealername) || this.Dealername.All(char.IsWhiteSpace)))
             {
                 this.ErrorMessage = Resources.EmptyDealername;
                 message = Resources.EmptyBranchName;
@@ -1665,7 +1665,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                 return;
             }
 
-            if (window.Dealername.IsVisible && !GlobalDataCache.GETInstance.IsInstTerminal && string.IsNullOrEmpty(this.Dealername))
+            if (window.Dealername.IsVisible && !SessionData.GETInstance.IsInstTerminal && string.IsNullOrEmpty(this.Dealername))
             {
                 this.ErrorMessage = Resources.EmptyDealername;
                 message = Resources.EmptyDealername;
@@ -1701,14 +1701,14 @@ namespace CommonFrontEnd.ViewModel.Institution
 
             // When an institution admin edits the admin record (id 0), any branch is removed and
             // submission stops, so the user has to submit again.
-            if (DealerTraderViewModel.GetInstance.SelectedDealerTrader != null && GlobalDataCache.GETInstance.IsInstTerminal && GlobalDataCache.GETInstance.IsLoggedIN && GlobalDataCache.GETInstance.Role?.ToLower() == CommonFrontEnd.Common.Enumerations.Role.InstAdmin.ToString().ToLower() && this.Branch != string.Empty && DealerTraderViewModel.GetInstance.SelectedDealerTrader?.DealerTraderId == 0 && window.Title != AboutAddDealerRegistration)
+            if (DealerTraderViewModel.GetInstance.SelectedDealerTrader != null && SessionData.GETInstance.IsInstTerminal && SessionData.GETInstance.IsLoggedIN && SessionData.GETInstance.Role?.ToLower() == CommonFrontEnd.Common.Enumerations.Role.InstAdmin.ToString().ToLower() && this.Branch != string.Empty && DealerTraderViewModel.GetInstance.SelectedDealerTrader?.DealerTraderId == 0 && window.Title != AboutAddDealerRegistration)
             {
                 this.Branch = string.Empty;
                 this.ErrorMessage = Resources.InstAdminBranchNotRequired;
                 return;
             }
 
-            if (DealerTraderViewModel.GetInstance.SelectedDealerTrader == null && GlobalDataCache.GETInstance.IsInstTerminal && GlobalDataCache.GETInstance.IsLoggedIN && GlobalDataCache.GETInstance.Role?.ToLower() == CommonFrontEnd.Common.Enumerations.Role.InstAdmin.ToString().ToLower() && this.Branch != string.Empty && window.Title == AboutAdminRegistration)
+            if (DealerTraderViewModel.GetInstance.SelectedDealerTrader == null && SessionData.GETInstance.IsInstTerminal && SessionData.GETInstance.IsLoggedIN && SessionData.GETInstance.Role?.ToLower() == CommonFrontEnd.Common.Enumerations.Role.InstAdmin.ToString().ToLower() && this.Branch != string.Empty && window.Title == AboutAdminRegistration)
             {
                 this.Branch = string.Empty;
                 this.ErrorMessage = Resources.InstAdminBranchNotRequired;
@@ -1794,7 +1794,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                 }
                 else
                 {
-                    if (window.EInstName.IsVisible && !GlobalDataCache.GETInstance.IsInstTerminal)
+                    if (window.EInstName.IsVisible && !SessionData.GETInstance.IsInstTerminal)
                     {
                         if (!FullName.All(c => char.IsLetterOrDigit(c) || char.IsWhiteSpace(c)))
                         {
@@ -1805,7 +1805,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                         }
                     }
 
-                    if (window.EInstName.IsVisible && GlobalDataCache.GETInstance.IsInstTerminal)
+                    if (window.EInstName.IsVisible && SessionData.GETInstance.IsInstTerminal)
                     {
                         if (!FullName.All(c => char.IsLetterOrDigit(c) || char.IsWhiteSpace(c)))
                         {
@@ -1816,7 +1816,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                         }
                     }
 
-                    if (window.Dealername.IsVisible && GlobalDataCache.GETInstance.IsInstTerminal)
+                    if (window.Dealername.IsVisible && SessionData.GETInstance.IsInstTerminal)
                     {
                         if (!Dealername.All(c => char.IsLetterOrDigit(c) || char.IsWhiteSpace(c)))
                         {
@@ -1826,7 +1826,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                             return;
                         }
                     }
-                    if (window.Dealername.IsVisible && !GlobalDataCache.GETInstance.IsInstTerminal)
+                    if (window.Dealername.IsVisible && !SessionData.GETInstance.IsInstTerminal)
                     {
                         if (!Dealername.All(c => char.IsLetterOrDigit(c) || char.IsWhiteSpace(c)))
                         {
@@ -1896,7 +1896,7 @@ namespace CommonFrontEnd.ViewModel.Institution
 
                     if (window.Dealername.IsVisible)
                     {
-                        if (GlobalDataCache.GETInstance.IsInstTerminal && window.Title == AboutAddDealerRegistration)
+                        if (SessionData.GETInstance.IsInstTerminal && window.Title == AboutAddDealerRegistration)
                         {
                             if (MainWindowVM.GetInstance.DealerMemory != null)
                             {
@@ -1912,7 +1912,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                             }
                         }
 
-                        else if (!GlobalDataCache.GETInstance.IsInstTerminal && window.Title == AboutAddTraderRegistration)
+                        else if (!SessionData.GETInstance.IsInstTerminal && window.Title == AboutAddTraderRegistration)
                         {
                             if (MainWindowVM.GetInstance.TraderMemory != null)
                             {
@@ -1927,7 +1927,7 @@ namespace CommonFrontEnd.ViewModel.Institution
 
                         }
 
-                        else if (GlobalDataCache.GETInstance.IsInstTerminal && window.Title == AboutEditDealerRegistration)
+                        else if (SessionData.GETInstance.IsInstTerminal && window.Title == AboutEditDealerRegistration)
                         {
                             if (MainWindowVM.GetInstance.DealerMemory != null)
                             {
@@ -1947,7 +1947,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                             }
                         }
 
-                        else if (!GlobalDataCache.GETInstance.IsInstTerminal && window.Title == AboutEditTraderRegistration)
+                        else if (!SessionData.GETInstance.IsInstTerminal && window.Title == AboutEditTraderRegistration)
                         {
                             if (MainWindowVM.GetInstance.TraderMemory != null)
                             {
@@ -1981,7 +1981,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                     {
                         if (window.InstBrokerIntDealerMemberID.IsVisible && !string.IsNullOrEmpty(this.InstBrokerIntDealerMemberID))
                         {
-                            if (GlobalDataCache.GETInstance.IsInstTerminal && window.Title == AboutAddDealerRegistration)
+                            if (SessionData.GETInstance.IsInstTerminal && window.Title == AboutAddDealerRegistration)
                             {
                                 if (MainWindowVM.GetInstance.DealerMemory != null)
                                 {
@@ -1997,7 +1997,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                                 }
                             }
 
-                            else if (!GlobalDataCache.GETInstance.IsInstTerminal && window.Title == AboutAddTraderRegistration)
+                            else if (!SessionData.GETInstance.IsInstTerminal && window.Title == AboutAddTraderRegistration)
                             {
                                 if (MainWindowVM.GetInstance.TraderMemory != null)
                                 {
@@ -2011,7 +2011,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                                 }
                             }
 
-                            else if (GlobalDataCache.GETInstance.IsInstTerminal && (window.Title == AboutEditDealerRegistration || window.Title == AboutEditInstAdminRegistration))
+                            else if (SessionData.GETInstance.IsInstTerminal && (window.Title == AboutEditDealerRegistration || window.Title == AboutEditInstAdminRegistration))
                             {
                                 if (MainWindowVM.GetInstance.DealerMemory != null)
                                 {
@@ -2048,11 +2048,11 @@ namespace CommonFrontEnd.ViewModel.Institution
                         }
                     }
 
-                    if (GlobalDataCache.GETInstance.IsInstTerminal)
+                    if (SessionData.GETInstance.IsInstTerminal)
                     {
-                        if (GlobalDataCache.GETInstance.IsLoggedIN)
+                        if (SessionData.GETInstance.IsLoggedIN)
                         {
-                            if (GlobalDataCache.GETInstance.Role?.ToLower() == CommonFrontEnd.Common.Enumerations.Role.InstAdmin.ToString().ToLower())
+                            if (SessionData.GETInstance.Role?.ToLower() == CommonFrontEnd.Common.Enumerations.Role.InstAdmin.ToString().ToLower())
                             {
                                 if (window.Title == AboutAdminRegistration)
                                 {
@@ -2089,7 +2089,7 @@ namespace CommonFrontEnd.ViewModel.Institution
 
                     // For the admin record on non-institution terminals, the full name doubles as
                     // the dealer name.
-                    if (!GlobalDataCache.GETInstance.IsInstTerminal && (this.DealerTraderId == 0 || this.DealerTraderId == 200))
+                    if (!SessionData.GETInstance.IsInstTerminal && (this.DealerTraderId == 0 || this.DealerTraderId == 200))
                         addDealerTraderModel.DealerName = this.FullName;
                     else
                         addDealerTraderModel.DealerName = this.Dealername;
@@ -2100,12 +2100,12 @@ namespace CommonFrontEnd.ViewModel.Institution
                     addDealerTraderModel.SecondaryMobileNumber = secondaeryone;
                     addDealerTraderModel.PrimaryIP = instAdminPrimaryIP;
                     addDealerTraderModel.SecondaryIP = instAdminSecondaryIP;
-                    addDealerTraderModel.UserMemberId = GlobalDataCache.GETInstance.InstId;
+                    addDealerTraderModel.UserMemberId = SessionData.GETInstance.InstId;
                     addDealerTraderModel.DealerTraderId = this.DealerTraderId;
                     addDealerTraderModel.InternalID = this.InstBrokerIntDealerMemberID;
                     addDealerTraderModel.UserRights = this.UserRights;
 
-                    if (GlobalDataCache.GETInstance.IsInstTerminal)
+                    if (SessionData.GETInstance.IsInstTerminal)
                     {
                         if (this.DealerTraderId == 0 && !btnAddDealer)
                         {
@@ -2146,19 +2146,19 @@ namespace CommonFrontEnd.ViewModel.Institution
                     // Institution admins and users whose NewRole is Admin send as their
                     // institution and dealer, while Admin users send as their member and trader.
                     // The target fields are always -1.
-                    if (GlobalDataCache.GETInstance.Role.ToString().ToLower() == CommonFrontEnd.Common.Enumerations.Role.InstAdmin.ToString().ToLower() || GlobalDataCache.GETInstance.NewRole == ConstantMessages.Admin)
+                    if (SessionData.GETInstance.Role.ToString().ToLower() == CommonFrontEnd.Common.Enumerations.Role.InstAdmin.ToString().ToLower() || SessionData.GETInstance.NewRole == ConstantMessages.Admin)
                     {
                         instDealerRegistrationRequest.TargetMember = -1;
                         instDealerRegistrationRequest.TargetTrader = -1;
-                        instDealerRegistrationRequest.SourceMember = GlobalDataCache.GETInstance.InstId;
-                        instDealerRegistrationRequest.SourceTrader = GlobalDataCache.GETInstance.DealerId;
+                        instDealerRegistrationRequest.SourceMember = SessionData.GETInstance.InstId;
+                        instDealerRegistrationRequest.SourceTrader = SessionData.GETInstance.DealerId;
                         instDealerRegistrationRequest.MemberID = -1;
                     }
 
-                    else if (GlobalDataCache.GETInstance.Role.ToString().ToLower() == CommonFrontEnd.Common.Enumerations.Role.Admin.ToString().ToLower())
+                    else if (SessionData.GETInstance.Role.ToString().ToLower() == CommonFrontEnd.Common.Enumerations.Role.Admin.ToString().ToLower())
                     {
-                        instDealerRegistrationRequest.SourceMember = Convert.ToInt32(GlobalDataCache.GETInstance.MemberId);
-                        instDealerRegistrationRequest.SourceTrader = Convert.ToInt32(GlobalDataCache.GETInstance.TraderId);
+                        instDealerRegistrationRequest.SourceMember = Convert.ToInt32(SessionData.GETInstance.MemberId);
+                        instDealerRegistrationRequest.SourceTrader = Convert.ToInt32(SessionData.GETInstance.TraderId);
                         instDealerRegistrationRequest.TargetMember = -1;
                         instDealerRegistrationRequest.TargetTrader = -1;
                         instDealerRegistrationRequest.DealerID = this.DealerTraderId;
@@ -2187,7 +2187,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                     // Role codes sent: 4 is a trader added from an institution terminal, 1 is the
                     // ConstantMessages chief dealer, 2 is a dealer, 0 is the Constants chief
                     // dealer, 5 is an institution admin and 3 is any other non-institution user.
-                    if (GlobalDataCache.GETInstance.IsInstTerminal)
+                    if (SessionData.GETInstance.IsInstTerminal)
                     {
                         if (this.DealerTraderId == 0 && !btnAddDealer)
                         {
@@ -2226,21 +2226,21 @@ namespace CommonFrontEnd.ViewModel.Institution
                     instDealerRegistrationRequest.Filler2 = string.Empty;
                     // Sent user type is 4 on institution terminals and 2 otherwise. The admin path
                     // below overrides it with 3 or 1.
-                    instDealerRegistrationRequest.UserType = GlobalDataCache.GETInstance.IsInstTerminal ? (short)4 : (short)2;
+                    instDealerRegistrationRequest.UserType = SessionData.GETInstance.IsInstTerminal ? (short)4 : (short)2;
                     addDealerTraderModel.UserStatus = this.SelectedUserStatus == CFECommonModel.Institution.UserStatus.Active.ToString() ? (short)1 : (short)2;
-                    addDealerTraderModel.UserType = (UserType)(GlobalDataCache.GETInstance.IsInstTerminal ? 4 : 2);
+                    addDealerTraderModel.UserType = (UserType)(SessionData.GETInstance.IsInstTerminal ? 4 : 2);
 
                     if (this._selectedDealerIdentifier == 0)
                     {
                         // The local key combines member and id. For example, member 123 with id 45
                         // gives 123 × 100000 + 45 = 12300045. Institution terminals use -1 until
                         // the server assigns a key.
-                        addDealerTraderModel.Identifier = GlobalDataCache.GETInstance.IsInstTerminal ? -1 : Convert.ToInt32(GlobalDataCache.GETInstance.MemberId) * 100000 + DealerTraderId;
+                        addDealerTraderModel.Identifier = SessionData.GETInstance.IsInstTerminal ? -1 : Convert.ToInt32(SessionData.GETInstance.MemberId) * 100000 + DealerTraderId;
                         addDealerTraderModel.DealerName = Dealername;
-                        addDealerTraderModel.UserType = (UserType)(GlobalDataCache.GETInstance.IsInstTerminal ? 4 : 2);
+                        addDealerTraderModel.UserType = (UserType)(SessionData.GETInstance.IsInstTerminal ? 4 : 2);
                         instDealerRegistrationRequest.AUDFlag = Constants.Add;
 
-                        if (GlobalDataCache.GETInstance.IsInstTerminal)
+                        if (SessionData.GETInstance.IsInstTerminal)
                         {
                             // On an institution add, the entered id travels in MemberID and
                             // DealerID is -1. Non-institution adds do the reverse.
@@ -2257,7 +2257,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                     {
                         addDealerTraderModel.Identifier = this.SelectedIdentifier;
 
-                        if (GlobalDataCache.GETInstance.IsInstTerminal)
+                        if (SessionData.GETInstance.IsInstTerminal)
                         {
                             instDealerRegistrationRequest.DealerID = this.DealerTraderId;
                             instDealerRegistrationRequest.MemberID = -1;
@@ -2274,11 +2274,11 @@ namespace CommonFrontEnd.ViewModel.Institution
                     {
                         instDealerRegistrationRequest.DealerID = this.DealerTraderId;
 
-                        if (GlobalDataCache.GETInstance.IsInstTerminal)
+                        if (SessionData.GETInstance.IsInstTerminal)
                         {
                             // The institution admin key uses a 10000 multiplier. For example,
                             // institution 12 with id 7 gives 120007.
-                            addDealerTraderModel.Identifier = GlobalDataCache.GETInstance.InstId * 10000 + this.DealerTraderId;
+                            addDealerTraderModel.Identifier = SessionData.GETInstance.InstId * 10000 + this.DealerTraderId;
                             addDealerTraderModel.UserType = UserType.InstAdmin;
                             addDealerTraderModel.DealerName = FullName;
                             addDealerTraderModel.UserStatus = 1;
@@ -2289,7 +2289,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                         }
                         else
                         {
-                            addDealerTraderModel.Identifier = Convert.ToInt32(GlobalDataCache.GETInstance.MemberId) * 100000 + this.DealerTraderId;
+                            addDealerTraderModel.Identifier = Convert.ToInt32(SessionData.GETInstance.MemberId) * 100000 + this.DealerTraderId;
                             addDealerTraderModel.UserType = UserType.BoltAdmin;
                             addDealerTraderModel.DealerName = FullName;
                             addDealerTraderModel.UserStatus = 1;
@@ -2299,7 +2299,7 @@ namespace CommonFrontEnd.ViewModel.Institution
 
                             // Terminals that are Bow but not ZALVITRO update the admin record, and all
                             // others add it.
-                            if (GlobalDataCache.GETInstance.IsBowTerminal && !GlobalDataCache.GETInstance.IsZalvitroTerminal)
+                            if (SessionData.GETInstance.IsBowTerminal && !SessionData.GETInstance.IsZalvitroTerminal)
                             {
                                 instDealerRegistrationRequest.AUDFlag = Constants.Modify;
                             }
@@ -2314,7 +2314,7 @@ namespace CommonFrontEnd.ViewModel.Institution
 
                     // A non-institution trader add is refused when the trader id is already in
                     // TraderMemory, whatever the name or internal ID.
-                    if (!GlobalDataCache.GETInstance.IsInstTerminal && instDealerRegistrationRequest != null && instDealerRegistrationRequest.AUDFlag == Constants.Add && instDealerRegistrationRequest.UserType == 2)
+                    if (!SessionData.GETInstance.IsInstTerminal && instDealerRegistrationRequest != null && instDealerRegistrationRequest.AUDFlag == Constants.Add && instDealerRegistrationRequest.UserType == 2)
                     {
                         if (MainWindowVM.GetInstance.TraderMemory != null)
                         {

@@ -9,7 +9,7 @@ using CommonFrontEnd.View.Trade;
 namespace CommonFrontEnd.ViewModel.PersonalDownload
 {
     // The login session (MarketWatch.Shared.SessionData) read under another name.
-    using LoginDetails = MarketWatch.Shared.SessionData;
+    using SessionData = MarketWatch.Shared.SessionData;
     class PersonalSettingVM : BaseViewModel
     {
         /// <summary>
@@ -38,7 +38,7 @@ namespace CommonFrontEnd.ViewModel.PersonalDownload
         {
             // The setting is expected as "Old" or "New". Null or empty falls back to old. Any
             // other text runs no setter, so the static index keeps whatever value it already had.
-            string value = LoginDetails.GETInstance.IsAD2TRFormat;
+            string value = SessionData.GETInstance.IsAD2TRFormat;
             if (String.IsNullOrEmpty(value))
             {
                 isOldformat = true;

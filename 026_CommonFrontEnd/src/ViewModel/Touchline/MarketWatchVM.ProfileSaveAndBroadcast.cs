@@ -22,7 +22,7 @@ using System.Windows.Media;
 namespace CommonFrontEnd.ViewModel.Touchline
 {
     // The login session (MarketWatch.Shared.SessionData) read under another name.
-    using LoginDetails = global::MarketWatch.Shared.SessionData;
+    using SessionData = global::MarketWatch.Shared.SessionData;
     using Order = CommonFrontEnd.Common.Enumerations.Order;
     public partial class MarketWatchVM : INotifyPropertyChanged
     {
@@ -302,7 +302,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
                 oDataAccessLayer2.OpenConnection(1);
                 // The member id and trader id are escaped before being placed between the quoted
                 // fragments of the query.
-                string strQuery = resxMarketWatchConstants.SELECT_COLPROFILE_FROM_MDMCOLPROFILING_WHERE_MEMBERID_EQUALS + EscapeSqlValue(LoginDetails.GETInstance.MemberId.ToString()) + resxMarketWatchConstants.AND_TRADERID_EQUALS + EscapeSqlValue(LoginDetails.GETInstance.TraderId.ToString()) + resxMarketWatchConstants.acSQ;
+                string strQuery = resxMarketWatchConstants.SELECT_COLPROFILE_FROM_MDMCOLPROFILING_WHERE_MEMBERID_EQUALS + EscapeSqlValue(SessionData.GETInstance.MemberId.ToString()) + resxMarketWatchConstants.AND_TRADERID_EQUALS + EscapeSqlValue(SessionData.GETInstance.TraderId.ToString()) + resxMarketWatchConstants.acSQ;
                 SQLiteDataReader oDataReader = oDataAccessLayer2.ExecuteDataReader(1, strQuery, CommandType.Text, null);
 
                 while (oDataReader.Read())

@@ -7,7 +7,7 @@ using CommonFrontEnd.SharedMemories;
 namespace CommonFrontEnd.ViewModel.Trade
 {
     // The login session (MarketWatch.Shared.SessionData) read under another name.
-    using LoginDetails = MarketWatch.Shared.SessionData;
+    using SessionData = MarketWatch.Shared.SessionData;
     public class PersonalDownloadProgressVM : BaseViewModel
     {
         #region Instance Variable()
@@ -71,7 +71,7 @@ namespace CommonFrontEnd.ViewModel.Trade
             // Visibility is held as text for binding. Only the admin role sees the trade count,
             // and a null role stays collapsed.
             TradeCountVisibility = "Collapsed";
-            if (LoginDetails.GETInstance.Role?.ToLower() == CommonConstants.ROLE_ADMIN)
+            if (SessionData.GETInstance.Role?.ToLower() == CommonConstants.ROLE_ADMIN)
             {
                 TradeCountVisibility = "Visible";
             }

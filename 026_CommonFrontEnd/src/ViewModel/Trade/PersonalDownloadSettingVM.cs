@@ -12,7 +12,7 @@ using CommonFrontEnd.Model.Trade;
 namespace CommonFrontEnd.ViewModel.Trade
 {
     // The login session (MarketWatch.Shared.SessionData) read under another name.
-    using LoginDetails = MarketWatch.Shared.SessionData;
+    using SessionData = MarketWatch.Shared.SessionData;
     class PersonalDownloadSettingVM : BaseViewModel
     {
         #region Instance Variable()
@@ -115,7 +115,7 @@ namespace CommonFrontEnd.ViewModel.Trade
                         // Rows are written only for the admin role. For any other role the chosen
                         // file is still created or truncated, but it stays empty and no success
                         // message appears.
-                        if (LoginDetails.GETInstance.Role.ToLower() == CommonFrontEnd.Common.CommonConstants.ROLE_ADMIN)
+                        if (SessionData.GETInstance.Role.ToLower() == CommonFrontEnd.Common.CommonConstants.ROLE_ADMIN)
                         {
                             foreach (KeyValuePair<long, object> item in _DictList)
                             {
@@ -212,7 +212,7 @@ namespace CommonFrontEnd.ViewModel.Trade
                 {
                     using (tw = new StreamWriter(saveFile.FileName, false, CommonFunctions.PipeFormatEncoder()))
                     {
-                        if (LoginDetails.GETInstance.Role.ToLower() == CommonFrontEnd.Common.CommonConstants.ROLE_ADMIN)
+                        if (SessionData.GETInstance.Role.ToLower() == CommonFrontEnd.Common.CommonConstants.ROLE_ADMIN)
                         {
                             if (queryNumber == 1)
                             {

@@ -953,25 +953,25 @@ namespace CommonFrontEnd.ViewModel.Order
             get { return _chkBOWOrder; }
             set
             {
-                bool bPrevBOWStatus_PR177 = false;
-                bool boolBowNotLogin_PR177 = false;
+                bool bPrevBOWStatus = false;
+                bool boolBowNotLogin = false;
                 // The old value must be captured before the field is overwritten, or the
                 // transition could not be detected.
-                bPrevBOWStatus_PR177 = _chkBOWOrder;
+                bPrevBOWStatus = _chkBOWOrder;
                 _chkBOWOrder = value;
                 NotifyPropertyChanged("chkBOWOrder");
-                if (bPrevBOWStatus_PR177 == false && chkBOWOrder)
+                if (bPrevBOWStatus == false && chkBOWOrder)
                 {
                     if (!CommonFrontEnd.SharedMemories.SIngletonClass.GETInstance.IsBOWLoggedIN)
-                        boolBowNotLogin_PR177 = true;
+                        boolBowNotLogin = true;
                 }
                 // ExecuteBlockDealSubmitButton runs on every set, whether the value changed or not. The login message is
                 // written after it, so it is the last ErrorMsg this setter writes.
                 PopulateClientIdforBOWchk();
-                if (boolBowNotLogin_PR177)
+                if (boolBowNotLogin)
                 {
                     ErrorMsg = CommonFrontEnd.Common.LogMessages.BOW_OTP_NOT_VALIDTED_CONTENT;
-                    boolBowNotLogin_PR177 = false;
+                    boolBowNotLogin = false;
                 }
             }
         }

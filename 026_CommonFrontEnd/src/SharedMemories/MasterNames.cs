@@ -19,12 +19,6 @@ namespace CommonFrontEnd.SharedMemories
         public long UnderlyingPriceInINR => StrikePrice;
         /// <summary>The market the contract trades in; no master file carries it.</summary>
         public string BestHab { get; set; }
-        public string 쌨슟슿 => ScripSegment;
-        public string 쌡쌧쌋 => ExpiryDate;
-        public long 싲싾싌 => StrikePrice;
-        public int 슼싖슾 => ComplexInstrumentType;
-        public string 실_콹 => ScripId;
-        public string 싯 => ScripId;
     }
 
     public partial class CurrencyMasterBase
@@ -39,12 +33,6 @@ namespace CommonFrontEnd.SharedMemories
         public long UnderlyingPriceInINR => StrikePrice;
         /// <summary>The market the contract trades in; no master file carries it.</summary>
         public string BestHub { get; set; }
-        public string 쌨슟슿 => ScripSegment;
-        public string 쌡쌧쌋 => ExpiryDate;
-        public long 싲싾싌 => StrikePrice;
-        public int 슼싖슾 => ComplexInstrumentType;
-        public string 실_콹 => ScripId;
-        public string 싯 => ScripId;
     }
 
     public partial class ZALVITROCommodityMasterBaseCO
@@ -62,11 +50,7 @@ namespace CommonFrontEnd.SharedMemories
         public string BestHub { get; set; }
         /// <summary>The complex instrument type of the contract; no commodity master file carries it.</summary>
         public int ComplexInstrumentType { get; set; }
-        public string 쌨슟슿 => ScripSegment;
-        public string 쌡쌧쌋 => Expiry;
         public long 싲싾싌 => StrikePrice;
-        public int 슼싖슾 => ComplexInstrumentType;
-        public string 슶 => ScripDesc;
     }
 
     internal static class IndustrySegmentName

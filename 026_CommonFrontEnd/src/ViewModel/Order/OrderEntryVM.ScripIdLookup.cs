@@ -50,14 +50,14 @@ namespace CommonFrontEnd.ViewModel.Order
                                     // leaving a stale identifier from an earlier pick.
                                     if (ScripIDColl != null && ScripIDColl.Count > 0)
                                     {
-                                        // Every lookup also requires 슼싖슾 to equal 10.
+                                        // Every lookup also requires ComplexInstrumentType to equal 10.
                                         // FirstOrDefault returns null when nothing matches, so
                                         // ScripIDSelected can become null as well as empty.
-                                        ScripIDSelected = MasterSharedMemory.objMasterDerivativeDictBaseZALVITRO.Values.Where(item => item.쌨슟슿 == ScripSelectedSegment
-                                    && item.슼싖슾 == 10
-                                    && item.쌡쌧쌋 == expiryDate
-                                    && item.싲싾싌 == strikePrice
-                                    ).Select(item => item.실_콹).FirstOrDefault();
+                                        ScripIDSelected = MasterSharedMemory.objMasterDerivativeDictBaseZALVITRO.Values.Where(item => item.ScripSegment == ScripSelectedSegment
+                                    && item.ComplexInstrumentType == 10
+                                    && item.ExpiryDate == expiryDate
+                                    && item.StrikePrice == strikePrice
+                                    ).Select(item => item.ScripId).FirstOrDefault();
                                     }
                                     else
                                         ScripIDSelected = string.Empty;
@@ -68,17 +68,17 @@ namespace CommonFrontEnd.ViewModel.Order
                             {
                                 if (StkPrcLst != null && StkPrcLst.Count() > 0)
                                 {
-                                    // Pair options take their identifier from 싯 rather than 실_콹;
+                                    // Pair options take their identifier from ScripId rather than ScripId;
                                     // otherwise the filter is the same as for the other derivative
                                     // types.
                                     long strikePrice = Convert.ToInt64(Convert.ToDouble(StkPriceSelected) * Math.Pow(10, DecimalPoint));
                                     if (ScripIDColl != null && ScripIDColl.Count > 0)
                                     {
-                                        ScripIDSelected = MasterSharedMemory.objMasterDerivativeDictBaseZALVITRO.Values.Where(item => item.쌨슟슿 == ScripSelectedSegment
-                                    && item.슼싖슾 == 10
-                                    && item.쌡쌧쌋 == expiryDate
-                                    && item.싲싾싌 == strikePrice
-                                    ).Select(item => item.싯).FirstOrDefault();
+                                        ScripIDSelected = MasterSharedMemory.objMasterDerivativeDictBaseZALVITRO.Values.Where(item => item.ScripSegment == ScripSelectedSegment
+                                    && item.ComplexInstrumentType == 10
+                                    && item.ExpiryDate == expiryDate
+                                    && item.StrikePrice == strikePrice
+                                    ).Select(item => item.ScripId).FirstOrDefault();
                                     }
                                     else
                                         ScripIDSelected = string.Empty;
@@ -100,11 +100,11 @@ namespace CommonFrontEnd.ViewModel.Order
                                     long strikePrice = Convert.ToInt64(Convert.ToDouble(StkPriceSelected) * Math.Pow(10, DecimalPoint));
                                     if (ScripIDColl != null && ScripIDColl.Count > 0)
                                     {
-                                        ScripIDSelected = MasterSharedMemory.objMasterCurrencyDictBaseZALVITRO.Values.Where(item => item.쌨슟슿 == ScripSelectedSegment
-                                        && item.슼싖슾 == 10
-                                        && item.쌡쌧쌋 == expiryDate
-                                        && item.싲싾싌 == strikePrice
-                                        ).Select(item => item.실_콹).FirstOrDefault();
+                                        ScripIDSelected = MasterSharedMemory.objMasterCurrencyDictBaseZALVITRO.Values.Where(item => item.ScripSegment == ScripSelectedSegment
+                                        && item.ComplexInstrumentType == 10
+                                        && item.ExpiryDate == expiryDate
+                                        && item.StrikePrice == strikePrice
+                                        ).Select(item => item.ScripId).FirstOrDefault();
                                     }
                                     else
                                         ScripIDSelected = string.Empty;
@@ -118,13 +118,13 @@ namespace CommonFrontEnd.ViewModel.Order
                                     long strikePrice = Convert.ToInt64(Convert.ToDouble(StkPriceSelected) * Math.Pow(10, DecimalPoint));
                                     if (ScripIDColl != null && ScripIDColl.Count > 0)
                                     {
-                                        // Pair options and straddles in currency read 싯, in the
+                                        // Pair options and straddles in currency read ScripId, in the
                                         // same way as derivative pair options.
-                                        ScripIDSelected = MasterSharedMemory.objMasterCurrencyDictBaseZALVITRO.Values.Where(item => item.쌨슟슿 == ScripSelectedSegment
-                                        && item.슼싖슾 == 10
-                                        && item.쌡쌧쌋 == expiryDate
-                                        && item.싲싾싌 == strikePrice
-                                        ).Select(item => item.싯).FirstOrDefault();
+                                        ScripIDSelected = MasterSharedMemory.objMasterCurrencyDictBaseZALVITRO.Values.Where(item => item.ScripSegment == ScripSelectedSegment
+                                        && item.ComplexInstrumentType == 10
+                                        && item.ExpiryDate == expiryDate
+                                        && item.StrikePrice == strikePrice
+                                        ).Select(item => item.ScripId).FirstOrDefault();
                                     }
                                     else
                                         ScripIDSelected = string.Empty;
@@ -140,17 +140,17 @@ namespace CommonFrontEnd.ViewModel.Order
                             if (IntrTypeSelected == CommonFrontEnd.Common.Enumerations.Order.ZALVITROCommodityInstrumentType.Future.ToString() || IntrTypeSelected == CommonFrontEnd.Common.Enumerations.Order.ZALVITROCommodityInstrumentType.Call.ToString() || IntrTypeSelected == CommonFrontEnd.Common.Enumerations.Order.ZALVITROCommodityInstrumentType.Put.ToString())
                             {
                                 // Commodity contracts have no pair-option branch, and their
-                                // identifier comes from 슶.
+                                // identifier comes from ScripDesc.
                                 if (StkPrcLst != null && StkPrcLst.Count() > 0)
                                 {
                                     long strikePrice = Convert.ToInt64(Convert.ToDouble(StkPriceSelected) * Math.Pow(10, DecimalPoint));
                                     if (ScripIDColl != null && ScripIDColl.Count > 0)
                                     {
-                                        ScripIDSelected = MasterSharedMemory.objMasterCommodityDictBaseZALVITRO.Values.Where(item => item.쌨슟슿 == ScripSelectedSegment
-                                    && item.슼싖슾 == 10
-                                    && item.쌡쌧쌋 == expiryDate
+                                        ScripIDSelected = MasterSharedMemory.objMasterCommodityDictBaseZALVITRO.Values.Where(item => item.ScripSegment == ScripSelectedSegment
+                                    && item.ComplexInstrumentType == 10
+                                    && item.Expiry == expiryDate
                                     && item.싲싾싌 == strikePrice
-                                    ).Select(item => item.슶).FirstOrDefault();
+                                    ).Select(item => item.ScripDesc).FirstOrDefault();
                                     }
                                     else
                                         ScripIDSelected = string.Empty;

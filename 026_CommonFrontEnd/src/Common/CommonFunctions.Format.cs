@@ -100,8 +100,6 @@ namespace CommonFrontEnd.Common
             return value.ToString("F" + Math.Max(decimals, 0), CultureInfo.InvariantCulture);
         }
 
-        public static string 슥(double value, int decimals) { return Format(value, decimals); }
-
         public static double RoundDoubleVal(double value, int decimals) { return Math.Round(value, decimals, MidpointRounding.AwayFromZero); }
 
         public static string FormatNumericStringInDecimalRetainingSignWithHalfUp(double value, int decimals)

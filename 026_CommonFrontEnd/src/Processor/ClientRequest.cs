@@ -7,8 +7,7 @@ namespace CommonFrontEnd.Processor
 {
     /// <summary>
     /// The request dispatcher (Business_Logic.RequestDispatcher) under the names and send calls
-    /// the screens use for it (ClientRequest.SendRequest, ProcessContext.ProcessImplication,
-    /// 싎.슥).
+    /// the screens use for it (ClientRequest.SendRequest, ProcessContext.ProcessImplication).
     /// </summary>
     internal class ClientRequest : Business_Logic.RequestDispatcher
     {
@@ -17,8 +16,6 @@ namespace CommonFrontEnd.Processor
         public void SendRequest(BaseRequest request) => Dispatch(request);
 
         public void ProcessImplication(BaseRequest request) => Dispatch(request);
-
-        public void 슥(BaseRequest request) => Dispatch(request);
     }
 }
 

@@ -773,11 +773,11 @@ public sealed partial class MainWindowVM : BaseViewModel, INotifyPropertyChanged
                 process.Kill();
             if (RoleInformationDetails.GETInstance.IsProxy)
             {
-                info = new ProcessStartInfo(쌣쌜.ToString());
+                info = new ProcessStartInfo(bowProLauncherProxyPath.ToString());
             }
             else
             {
-                info = new ProcessStartInfo(쌣슴.ToString()); 
+                info = new ProcessStartInfo(bowProLauncherPath.ToString()); 
             }
             
             info.Arguments = UIInterations.BowProLauncherArgs;

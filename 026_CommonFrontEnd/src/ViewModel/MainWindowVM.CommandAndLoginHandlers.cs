@@ -23,11 +23,11 @@ namespace CommonFrontEnd.ViewModel
     public sealed partial class MainWindowVM
     {
         /// <summary>The proxy and the direct launcher programs, beside the front end.</summary>
-        private static readonly DirectoryInfo 쌣쌜 = new DirectoryInfo(Path.GetFullPath(Path.Combine(Environment.CurrentDirectory, UIInterations.BowProLauncherProxy + ".exe")));
-        private static readonly DirectoryInfo 쌣슴 = new DirectoryInfo(Path.GetFullPath(Path.Combine(Environment.CurrentDirectory, UIInterations.BowProLauncher + ".exe")));
+        private static readonly DirectoryInfo bowProLauncherProxyPath = new DirectoryInfo(Path.GetFullPath(Path.Combine(Environment.CurrentDirectory, UIInterations.BowProLauncherProxy + ".exe")));
+        private static readonly DirectoryInfo bowProLauncherPath = new DirectoryInfo(Path.GetFullPath(Path.Combine(Environment.CurrentDirectory, UIInterations.BowProLauncher + ".exe")));
 
         /// <summary>The auction touchline once the back-office login has filled it; null before.</summary>
-        private static AuctionTouchLineVM 쌣슶;
+        private static AuctionTouchLineVM auctionTouchLineVM;
 
         /// <summary>The messages of the exchange and the broker, newest first, as the messaging window shows them.</summary>
         public static ObservableCollection<CommonMessagingWindowModel> CommonMessages { get; } = new ObservableCollection<CommonMessagingWindowModel>();
@@ -169,7 +169,7 @@ namespace CommonFrontEnd.ViewModel
         {
             foreach (int code in AuctionMaster.Keys.ToList())
                 AuctionTouchLineVM.OnAuctionBroadCastRecived(code);
-            쌣슶 = AuctionTouchLineVM.GetInstance;
+            auctionTouchLineVM = AuctionTouchLineVM.GetInstance;
         }
 
         /// <summary>An open index graph is drawn again from the ticks it holds.</summary>

@@ -181,7 +181,7 @@ namespace CommonFrontEnd.ViewModel
                 }
 
                 GlobalMemoryBlocks.GETInstance.DecryptedPassword = this.DecrypterdPwd = parser.GetSetting(Constants_CFE.Login, Constants_CFE.LoginPassword);
-                GlobalMemoryBlocks.GETInstance.DecryptedPassword = this.DecrypterdPwd = decrypt(DecrypterdPwd.ToCharArray(), 쌣싿);
+                GlobalMemoryBlocks.GETInstance.DecryptedPassword = this.DecrypterdPwd = decrypt(DecrypterdPwd.ToCharArray(), passwordShiftKey);
 
                 if (!LoginScreenVM.EquitySegChk && !LoginScreenVM.COMSegChk && !LoginScreenVM.CurSegChk)
                 {

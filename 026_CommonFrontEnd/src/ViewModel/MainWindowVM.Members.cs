@@ -68,7 +68,7 @@ namespace CommonFrontEnd.ViewModel
         public static SynchronizationContext ProcessScripDataSyncCtx => synchronizationContext;
 
         /// <summary>The key the saved passwords are shifted by (the same key the other password reads use).</summary>
-        private static readonly int 쌣싿 = 10;
+        private static readonly int passwordShiftKey = 10;
 
         private static EventHandler<PropertyChangedEventArgs> _staticPropertyChanged;
         private EventHandler _bcastUpdateVarRecieved;

@@ -674,7 +674,7 @@ namespace CommonFrontEnd.ViewModel
                     // used, so it is null if the class is first touched off the UI thread.
                     synchronizationContext.Send(s => ActivateDataToProcessingGrids(), null);
 
-                    if (쌣슶 == null)
+                    if (auctionTouchLineVM == null)
                     {
                         synchronizationContext.Send(s => AddAuctionDataColumns(), null);
                         synchronizationContext.Send(s => ShowAuctionInfo(), null);

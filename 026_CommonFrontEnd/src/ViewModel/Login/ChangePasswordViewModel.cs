@@ -745,7 +745,7 @@ namespace CommonFrontEnd.ViewModel.Login
                     // A new processor is built on each click for the non-institution path and the
                     // filled request is handed to it.
                     changePasswordProcessor = new 싎(new CommonFrontEnd.Processor.ChangePassword());
-                    changePasswordProcessor.슥(request);
+                    changePasswordProcessor.SendRequest(request);
                 }
             }
             else

@@ -414,7 +414,7 @@ namespace CommonFrontEnd.ViewModel.Order
 
         /// <summary>
         /// Yields every object of type T0 under Source, taking visual children in index order. A
-        /// child that is a T0 is yielded first, and then the items of OrderEntryVM.슥&lt;T0&gt; for that child
+        /// child that is a T0 is yielded first, and then the items of OrderEntryVM.FindDescendants&lt;T0&gt; for that child
         /// are walked. A child that is not a T0 is never yielded itself, but its items are still
         /// walked.
         /// </summary>
@@ -484,7 +484,7 @@ namespace CommonFrontEnd.ViewModel.Order
                         // into that child.
                         case 1:
                             _state = -1;
-                            _descendants = OrderEntryVM.슥<T0>(_child).GetEnumerator();
+                            _descendants = OrderEntryVM.FindDescendants<T0>(_child).GetEnumerator();
                             _state = -3;
                             break;
 
@@ -523,7 +523,7 @@ namespace CommonFrontEnd.ViewModel.Order
                             }
 
                             // A child that is not T0 is not yielded but is still walked.
-                            _descendants = OrderEntryVM.슥<T0>(_child).GetEnumerator();
+                            _descendants = OrderEntryVM.FindDescendants<T0>(_child).GetEnumerator();
                             _state = -3;
                         }
 

@@ -405,7 +405,7 @@ namespace CommonFrontEnd.ViewModel.Order
         private readonly Dictionary<string, object> explorerSegments = new Dictionary<string, object>();
 
         /// <summary>Every T under the element, children first.</summary>
-        private static IEnumerable<T0> 슥<T0>(DependencyObject source) where T0 : DependencyObject
+        private static IEnumerable<T0> FindDescendants<T0>(DependencyObject source) where T0 : DependencyObject
             => new DescendantEnumerator<T0>(-2) { Source = source };
 
         private void ResetOrderEntryFields(object parameter)

@@ -224,10 +224,10 @@ namespace CommonFrontEnd.ViewModel.Order
             public static Func<KeyValuePair<string, object>, object> 싟싯싐;
 
             /// <summary>
-            /// Grouping selector from a long key and its items to a c&lt;long,
+            /// Grouping selector from a long key and its items to a Group&lt;long,
             /// List&lt;object&gt;&gt;. Its target is assigned outside this class.
             /// </summary>
-            public static Func<long, IEnumerable<object>, c<long, List<object>>> 싟싯쌈;
+            public static Func<long, IEnumerable<object>, Group<long, List<object>>> 싟싯쌈;
 
             public static Func<ITPMaster, string> 싟싗슥;
 

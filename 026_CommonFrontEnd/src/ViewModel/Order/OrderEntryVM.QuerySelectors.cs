@@ -203,7 +203,7 @@ namespace CommonFrontEnd.ViewModel.Order
             /// Materialises each group with ToList so the group's contents are fixed when it is
             /// built and later enumeration does not rerun the query.
             /// </summary>
-            internal c<long, List<object>> CreateGroup(long key, IEnumerable<object> e) => new c<long, List<object>>(key, e.ToList());
+            internal Group<long, List<object>> CreateGroup(long key, IEnumerable<object> e) => new Group<long, List<object>>(key, e.ToList());
 
             internal string GetInstrumentName(ITPMaster x) => x.ITPInstrumenName;
 

@@ -4,8 +4,8 @@ namespace 슥
     /// The broadcast mode chosen in the internet bolt settings (multicast or UDP), which the
     /// settings window shows the address of when it opens.
     /// </summary>
-    internal static class 싩
+    internal static class InternetBoltSettingsMode
     {
-        public static string 싩쌆;
+        public static string BroadcastMode;
     }
 }

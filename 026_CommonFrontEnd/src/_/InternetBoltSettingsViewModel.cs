@@ -151,7 +151,7 @@ namespace 슥
                     InternetMode_PortTextContent = MulticastPort;
                     // This stored mode value is what the constructor checks to choose which
                     // address to show.
-                    싩.싩쌆 = wn.싧쌏();
+                    InternetBoltSettingsMode.BroadcastMode = wn.싧쌏();
 
                     // The text boxes are written only while a settings window is open; with none
                     // open, only the bound properties change.
@@ -188,7 +188,7 @@ namespace 슥
                     InternetMode_NoteVisibility = wn.쌢심();
                     InternetMode_InterfaceIPEnable = false;
                     InternetMode_PortTextContent = UdpPort;
-                    싩.싩쌆 = wn.쌋쌀();
+                    InternetBoltSettingsMode.BroadcastMode = wn.쌋쌀();
 
                     var bolt_settings = Application.Current.Windows.OfType<InternetBoltSettings>().FirstOrDefault();
                     if (bolt_settings != null)
@@ -240,7 +240,7 @@ namespace 슥
         /// </summary>
         public InternetBoltSettingsViewModel()
         {
-            if (싩.싩쌆 == wn.싧쌏())
+            if (InternetBoltSettingsMode.BroadcastMode == wn.싧쌏())
              Application.Current.Windows.OfType<InternetBoltSettings>().FirstOrDefault().슻슱.Text = MulticastAddress;
 
             else

@@ -100,7 +100,7 @@ namespace CommonFrontEnd.ViewModel.Order
         /// <summary>
         /// Static, so it is shared across all instances rather than held per window.
         /// </summary>
-        public static long 쌖슨;
+        public static long spreadLegScripCode;
         private string 쌖쌃;
         private long 쌖쌆;
         private string 쌖싏;

@@ -257,7 +257,7 @@ namespace CommonFrontEnd.ViewModel.Order
 					HeaderTitle = CommonFrontEnd.Common.CommonFunctions.GetTraderLimit((int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Equity_Der, CommonFrontEnd.SharedMemories.Limit.g_Limit[(int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Equity_Cash], 쌐.싉슸(), HeaderTitle, true);
 					// Spread-leg messages are set only for Derivative, Currency and Commodity.
 					// Other segments keep the previous ErrorMsg.
-					ErrorMsg = CommonFrontEnd.Common.CommonFunctions.DisplaySpreadLeg(ScripSelectedSegment, 쌖슨, BuySellInd);
+					ErrorMsg = CommonFrontEnd.Common.CommonFunctions.DisplaySpreadLeg(ScripSelectedSegment, spreadLegScripCode, BuySellInd);
 				}
 				else if (ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Debt.ToString())
 				{
@@ -266,12 +266,12 @@ namespace CommonFrontEnd.ViewModel.Order
 				else if (ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Currency.ToString())
 				{
 					HeaderTitle = CommonFrontEnd.Common.CommonFunctions.GetTraderLimit((int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Currency_Der, CommonFrontEnd.SharedMemories.Limit.g_Limit[(int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Currency_Der], 쌐.싉슸(), HeaderTitle, true);
-					ErrorMsg = CommonFrontEnd.Common.CommonFunctions.DisplaySpreadLeg(ScripSelectedSegment, 쌖슨, BuySellInd);
+					ErrorMsg = CommonFrontEnd.Common.CommonFunctions.DisplaySpreadLeg(ScripSelectedSegment, spreadLegScripCode, BuySellInd);
 				}
 				else if (ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Commodity.ToString())
 				{
 					HeaderTitle = CommonFrontEnd.Common.CommonFunctions.GetTraderLimit((int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Commodity_Der, CommonFrontEnd.SharedMemories.Limit.g_Limit[(int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Commodity_Der], 쌐.싉슸(), HeaderTitle, true);
-					ErrorMsg = CommonFrontEnd.Common.CommonFunctions.DisplaySpreadLeg(ScripSelectedSegment, 쌖슨, BuySellInd);
+					ErrorMsg = CommonFrontEnd.Common.CommonFunctions.DisplaySpreadLeg(ScripSelectedSegment, spreadLegScripCode, BuySellInd);
 				}
 				else if (ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.EGR.ToString())
 				{
@@ -309,7 +309,7 @@ namespace CommonFrontEnd.ViewModel.Order
 				else if (ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Derivative.ToString())
 				{
 					HeaderTitle = CommonFrontEnd.Common.CommonFunctions.GetTraderLimit((int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Equity_Der, CommonFrontEnd.SharedMemories.Limit.g_Limit[(int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Equity_Cash], 쌐.싉슸(), HeaderTitle, true);
-					ErrorMsg = CommonFrontEnd.Common.CommonFunctions.DisplaySpreadLeg(ScripSelectedSegment, 쌖슨, BuySellInd);
+					ErrorMsg = CommonFrontEnd.Common.CommonFunctions.DisplaySpreadLeg(ScripSelectedSegment, spreadLegScripCode, BuySellInd);
 				}
 				else if (ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Debt.ToString())
 				{
@@ -318,12 +318,12 @@ namespace CommonFrontEnd.ViewModel.Order
 				else if (ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Currency.ToString())
 				{
 					HeaderTitle = CommonFrontEnd.Common.CommonFunctions.GetTraderLimit((int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Currency_Der, CommonFrontEnd.SharedMemories.Limit.g_Limit[(int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Currency_Der], 쌐.싉슸(), HeaderTitle, true);
-					ErrorMsg = CommonFrontEnd.Common.CommonFunctions.DisplaySpreadLeg(ScripSelectedSegment, 쌖슨, BuySellInd);
+					ErrorMsg = CommonFrontEnd.Common.CommonFunctions.DisplaySpreadLeg(ScripSelectedSegment, spreadLegScripCode, BuySellInd);
 				}
 				else if (ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Commodity.ToString())
 				{
 					HeaderTitle = CommonFrontEnd.Common.CommonFunctions.GetTraderLimit((int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Commodity_Der, CommonFrontEnd.SharedMemories.Limit.g_Limit[(int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Commodity_Der], 쌐.싉슸(), HeaderTitle, true);
-					ErrorMsg = CommonFrontEnd.Common.CommonFunctions.DisplaySpreadLeg(ScripSelectedSegment, 쌖슨, BuySellInd);
+					ErrorMsg = CommonFrontEnd.Common.CommonFunctions.DisplaySpreadLeg(ScripSelectedSegment, spreadLegScripCode, BuySellInd);
 				}
 				else if (ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.EGR.ToString())
 				{

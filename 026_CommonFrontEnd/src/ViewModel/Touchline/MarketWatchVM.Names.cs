@@ -1,4 +1,3 @@
-using System.Collections.Concurrent;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
 using System.IO;
@@ -18,9 +17,6 @@ namespace CommonFrontEnd.ViewModel.Touchline
         // The timer that ends a typed search, created by the constructors and restarted by the key handler.
         private static Timer timerForSearching;
         private static void OnTimerElapsed(object sender, ElapsedEventArgs e) => _OnTimedEvent(sender, e);
-
-        // The tokens of the latest subscription reply.
-        private ConcurrentBag<int> 싈쌃 { get { return bags; } set { bags = value; } }
 
         // The rows in view, set on a scroll: the first row and the number of rows.
         private int firstVisibleRow;

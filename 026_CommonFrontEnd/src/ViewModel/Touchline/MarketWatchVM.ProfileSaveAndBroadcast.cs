@@ -419,7 +419,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
             MarketList = new List<AllIndicesModel>();
             GroupCombo = new List<string>();
             ScripProfilingCombo = new ObservableCollection<string>();
-            싈쌃 = new System.Collections.Concurrent.ConcurrentBag<int>();
+            bags = new System.Collections.Concurrent.ConcurrentBag<int>();
 
             // Registers GetVisibleRecords to run on scroll, so only the visible rows are updated.
             OnScrollUpdateVisibleItemsOnly += new ShowVisibleRecordsEventHandler(GetVisibleRecords);

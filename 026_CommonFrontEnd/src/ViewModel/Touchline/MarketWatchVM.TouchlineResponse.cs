@@ -31,10 +31,10 @@ namespace CommonFrontEnd.ViewModel.Touchline
         /// </summary>
         private void OnTouchlineResponse(ConcurrentBag<int> inputData)
         {
-            싈쌃 = new ConcurrentBag<int>();
+            bags = new ConcurrentBag<int>();
             // Membership is tested against the set just received, so each callback judges every
             // row by the latest subscription only.
-            싈쌃 = inputData;
+            bags = inputData;
             ParallelOptions parallelOptions = new ParallelOptions { MaxDegreeOfParallelism = 10 };
             // Rows are refreshed up to ten at a time. Each row is either refreshed or reset, so a
             // row never keeps values from a token that has left the subscription.
@@ -46,7 +46,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
 
                 // ConcurrentBag.Contains is a linear LINQ scan, so each row costs time in
                 // proportion to the number of subscribed tokens.
-                if (싈쌃.Contains(token))
+                if (bags.Contains(token))
                 {
                     UpdateTouchlineDataInScrollerDataCollection(token);
                 }

@@ -241,7 +241,7 @@ Partial Public Class frmListBankTransactions
             lobjAppSettingsReader = Nothing
             퀡큟 = True
             SetVllaueTocntrlSearchParams()
-            If Not Global.큕.퀭.퀔퀃 Then Global.큕.퀭.큕(dockmanger, 퀡퀶)
+            If Not Global.큕.퀭.gblnDefaultOpenSearchPanelInBooksSetting Then Global.큕.퀭.큕(dockmanger, 퀡퀶)
 
         Catch ex As Exception
             Logger.WriteLog(a.fn.퀝퀣() + ex.Message)
@@ -367,7 +367,7 @@ Partial Public Class frmListBankTransactions
                 End If
 
                 ' Following lines of code are once again put outside actual call.
-                If Not Global.큕.퀭.퀔퀃 Then
+                If Not Global.큕.퀭.gblnDefaultOpenSearchPanelInBooksSetting Then
                     ' Focus moves only after a full listing that produced rows, so single-record
                     ' updates never take focus.
                     If pobjRecordHelper Is Nothing Then

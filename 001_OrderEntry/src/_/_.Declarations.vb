@@ -21,7 +21,7 @@ Partial Module 퀭
 
 
     Public 쿾퀳 As String
-    Public 퀚큇 As Boolean
+    Public gblnFocusMWfrmBksSetting As Boolean
     Public 퀚쿽 As List(Of frmMultiLegMW)
     Public 퀚퀞 As Short
     #End Region
@@ -35,7 +35,7 @@ Partial Module 퀭
     ''' Highest tab position assigned by 퀀.
     ''' </summary>
     Public 퀎클 As Integer
-    Public 퀎큺 As Boolean
+    Public gblnShowAddScripControlSetting As Boolean
     Public 퀎퀢 As Integer
     Public 퀿퀔 As Boolean
 
@@ -170,9 +170,9 @@ Partial Module 퀭
                     iTabIndex = 1
                 End If
                 For Each Formname As String In 퀎큓.Keys
-                    ' The name exclusions apply only while 퀚큇 is True. Otherwise every entry in 퀎큓
+                    ' The name exclusions apply only while gblnFocusMWfrmBksSetting is True. Otherwise every entry in 퀎큓
                     ' takes part in cycling.
-                    If Not ((Formname = a.fn.큃큂()) OrElse (Formname = a.fn.퀷퀊()) OrElse (Formname = a.fn.큰퀨()) OrElse (Formname = a.fn.큲큋()) OrElse (Formname = a.fn.큰퀥()) OrElse (Formname = a.fn.퀽큺()) OrElse (Formname = a.fn.퀽큲()) OrElse (Formname = a.fn.큰퀾())) OrElse Not 퀚큇 Then
+                    If Not ((Formname = a.fn.큃큂()) OrElse (Formname = a.fn.퀷퀊()) OrElse (Formname = a.fn.큰퀨()) OrElse (Formname = a.fn.큲큋()) OrElse (Formname = a.fn.큰퀥()) OrElse (Formname = a.fn.퀽큺()) OrElse (Formname = a.fn.퀽큲()) OrElse (Formname = a.fn.큰퀾())) OrElse Not gblnFocusMWfrmBksSetting Then
                         If CType(퀎큓(Formname), cmpForm).Visible Then
                             bFound = True
                             ' When moving to the next form, the current one is skipped even if its
@@ -242,7 +242,7 @@ Partial Module 퀭
                 ' activated nothing.
                 If bActivated = False Then
                     For Each Formname As String In 퀎큓.Keys
-                        If Not ((Formname = a.fn.큃큂()) OrElse (Formname = a.fn.퀷퀊()) OrElse (Formname = a.fn.큰퀨()) OrElse (Formname = a.fn.큲큋()) OrElse (Formname = a.fn.큰퀥()) OrElse (Formname = a.fn.퀽큺()) OrElse (Formname = a.fn.퀽큲()) OrElse (Formname = a.fn.큰퀾())) OrElse Not 퀚큇 Then
+                        If Not ((Formname = a.fn.큃큂()) OrElse (Formname = a.fn.퀷퀊()) OrElse (Formname = a.fn.큰퀨()) OrElse (Formname = a.fn.큲큋()) OrElse (Formname = a.fn.큰퀥()) OrElse (Formname = a.fn.퀽큺()) OrElse (Formname = a.fn.퀽큲()) OrElse (Formname = a.fn.큰퀾())) OrElse Not gblnFocusMWfrmBksSetting Then
                             If CType(퀎큓(Formname), cmpForm).Visible Then
                                 If CType(퀎큓(Formname), cmpForm).Tag = iTabIndex _
                                     AndAlso (Formname <> 퀎퀂 OrElse bNextExpectedForm = False) Then
@@ -364,7 +364,7 @@ Partial Module 퀭
         Dim itabIndex As Short = 0
         If 퀎큓 IsNot Nothing AndAlso 퀎큓.Count > 0 Then
             For Each Formname As String In 퀎큓.Keys
-                ' This exclusion list is shorter than the one in 퀈 and does not depend on 퀚큇, so
+                ' This exclusion list is shorter than the one in 퀈 and does not depend on gblnFocusMWfrmBksSetting, so
                 ' forms tagged here may still be skipped when cycling.
                 If Not ((Formname = a.fn.퀷퀊()) OrElse (Formname = a.fn.큰퀨()) OrElse (Formname = a.fn.큲큋()) OrElse (Formname = a.fn.큰퀥()) OrElse (Formname = a.fn.퀽큺()) OrElse (Formname = a.fn.퀽큲())) Then
                     If CType(퀎큓(Formname), cmpForm).Visible Then
@@ -426,7 +426,7 @@ Partial Module 퀭
             multilegForm.Show()
             multilegForm.LoadMultiLegMW(Token)
             퀚쿽.Add(multilegForm)
-            multilegForm.ShowAddScrip((Not 퀎큺), False)
+            multilegForm.ShowAddScrip((Not gblnShowAddScripControlSetting), False)
             Return True
         Catch ex As Exception
             Logger.WriteLog(a.fn.퀽퀲() & ex.StackTrace & ex.Message)

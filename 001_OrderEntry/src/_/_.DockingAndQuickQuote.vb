@@ -6,10 +6,10 @@ Partial Module 퀭
 
     Public Sub 퀗()
         ' 퀔퀳 is set only after both values are read and converted. A stored value that CBool
-        ' cannot parse throws after 퀔큥 may already have been updated, and the error is logged.
+        ' cannot parse throws after gblnFitToColumnSetting may already have been updated, and the error is logged.
         Try
-            퀔큥 = CBool(Global.UserSettingsSQL.GetValueFromKey(퀚퀦, Global.UserSettingsSQL.FitToColumn, CStr(False)))
-            퀔큔 = CBool(Global.UserSettingsSQL.GetValueFromKey(퀚퀦, Global.UserSettingsSQL.FitToHeaderData, CStr(False)))
+            gblnFitToColumnSetting = CBool(Global.UserSettingsSQL.GetValueFromKey(퀚퀦, Global.UserSettingsSQL.FitToColumn, CStr(False)))
+            gblnFitToHeaderDataSetting = CBool(Global.UserSettingsSQL.GetValueFromKey(퀚퀦, Global.UserSettingsSQL.FitToHeaderData, CStr(False)))
             퀔퀳 = True
         Catch ex As Exception
             Infrastructure.Logger.WriteLog(fn.퀽큭() & ex.Message)
@@ -21,8 +21,8 @@ Partial Module 퀭
     ''' </summary>
     Public Sub 큂()
         Try
-            퀔쿽 = CBool(Global.UserSettings.GetValueFromKey(퀎큸, Global.UserSettings.FitToColumnAll, CStr(False)))
-            퀔크 = CBool(Global.UserSettings.GetValueFromKey(퀎큸, Global.UserSettings.FitToHeaderDataAll, CStr(False)))
+            gblnFitToColumnAllSetting = CBool(Global.UserSettings.GetValueFromKey(퀎큸, Global.UserSettings.FitToColumnAll, CStr(False)))
+            gblnFitToHeaderDataAllSetting = CBool(Global.UserSettings.GetValueFromKey(퀎큸, Global.UserSettings.FitToHeaderDataAll, CStr(False)))
             퀔쿻 = True
         Catch ex As Exception
             Infrastructure.Logger.WriteLog(fn.큈큕() & ex.Message)
@@ -30,8 +30,8 @@ Partial Module 퀭
     End Sub
     Public Sub 퀧()
         Try
-            퀔쿽 = CBool(Global.UserSettingsSQL.GetValueFromKey(퀚퀦, Global.UserSettingsSQL.FitToColumnAll, CStr(False)))
-            퀔크 = CBool(Global.UserSettingsSQL.GetValueFromKey(퀚퀦, Global.UserSettingsSQL.FitToHeaderDataAll, CStr(False)))
+            gblnFitToColumnAllSetting = CBool(Global.UserSettingsSQL.GetValueFromKey(퀚퀦, Global.UserSettingsSQL.FitToColumnAll, CStr(False)))
+            gblnFitToHeaderDataAllSetting = CBool(Global.UserSettingsSQL.GetValueFromKey(퀚퀦, Global.UserSettingsSQL.FitToHeaderDataAll, CStr(False)))
             퀔쿻 = True
         Catch ex As Exception
             Infrastructure.Logger.WriteLog(fn.큈퀫() & ex.Message)
@@ -45,14 +45,14 @@ Partial Module 퀭
         ' Any exception stops the remaining resets at that point. The error is logged and the
         ' later fields keep their old values.
         Try
-            퀔퀫 = True
+            gblnTimeInStatusStripDefaultSetting = True
             퀚퀙 = False
             퀀(SocketConnection.SocketHelper.Compression_Normal)
             퀚큱.퀖큅 = False
             퀚큸.퀖큅 = False
-            퀿큃 = Constants.General.ARBITRAGE_ORDERPRICE_TYPE_LTP
-            퀿퀵 = Constants.General.ARBITRAGE_ORDERVOLUME_TYPE_FIXED
-            퀿퀏 = fn.퀈()
+            gstrArbitrageOrderPriceTypeSetting = Constants.General.ARBITRAGE_ORDERPRICE_TYPE_LTP
+            gstrArbitrageOrderVolumeTypeSetting = Constants.General.ARBITRAGE_ORDERVOLUME_TYPE_FIXED
+            gstrArbitrageOrderVolumeValueSetting = fn.퀈()
             ' Close is called only when the connection is not already closed, then it is disposed
             ' and cleared, so a second logout skips this block.
             If 퀎큸 IsNot Nothing Then
@@ -70,7 +70,7 @@ Partial Module 퀭
                 퀚퀍.Dispose()
                 퀚퀍 = Nothing
             End If
-            퀚퀿 = True
+            gblnShowDownloadScriptsWarningOnLoginSetting = True
             퀚퀧 = Nothing
 
 
@@ -108,7 +108,7 @@ Partial Module 퀭
                 쿾퀻.SendToBack()
                 쿾퀻.Show()
                 쿾퀻.Hide()
-                CType(쿾퀻, frmScripAdd).큕.setCloseButton(퀎큺)
+                CType(쿾퀻, frmScripAdd).큕.setCloseButton(gblnShowAddScripControlSetting)
             End If
             If Not 쿾퀻 Is Nothing Then
                 If 쿾퀻.Owner Is Nothing Then
@@ -177,7 +177,7 @@ Partial Module 퀭
                     My.Forms.frmMDI.ElementHost1.Height = My.Forms.frmMDI.ElementHost1.Height + 23
                     퀚큷 = True
                 End If
-                If Not 퀎큺 Then
+                If Not gblnShowAddScripControlSetting Then
                 End If
             Catch ex As Exception
 
@@ -198,7 +198,7 @@ Partial Module 퀭
                     쿾큟.SendToBack()
                     쿾큟.Show()
                     쿾큟.Hide()
-                    CType(쿾큟, frmScripAddNew).큕.setCloseButton(퀎큺)
+                    CType(쿾큟, frmScripAddNew).큕.setCloseButton(gblnShowAddScripControlSetting)
                 End If
                 If Not 쿾큟 Is Nothing Then
                     If 쿾큟.Owner Is Nothing Then
@@ -245,7 +245,7 @@ Partial Module 퀭
                         My.Forms.frmMDI.ElementHost1.Height = My.Forms.frmMDI.ElementHost1.Height + 23
                         퀚큷 = True
                     End If
-                    If Not 퀎큺 Then
+                    If Not gblnShowAddScripControlSetting Then
                     End If
                 Catch ex As Exception
 

@@ -27,33 +27,33 @@ Partial Module 퀭
             쿾큯.DefaultMWID = UserSettings.GetValueFromKey(퀎큸, UserSettings.DefaultMarketWatch, 1)
 
 
-            퀔큞 = UserSettings.GetValueFromKey(퀎큸, UserSettings.DelayInScripSearchInMW, 2)
-            퀔큣 = UserSettings.GetValueFromKey(퀎큸, UserSettings.DelayInUserSearch, 2)
+            glngDelayInScripSearchInMWSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.DelayInScripSearchInMW, 2)
+            glngDelayInUserSearchSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.DelayInUserSearch, 2)
             '************************************************
             '*************USER SEARCH PARAMETERS*************
-            퀔쿼 = UserSettings.GetValueFromKey(퀎큸, UserSettings.SearchByLoginID, True)
+            gblnSearchByLoginIDSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.SearchByLoginID, True)
             ' The user search control is given the same flag that is stored in the module.
-            LoginBackOfficeIdControl.User.SearchByLoginId = 퀔쿼
+            LoginBackOfficeIdControl.User.SearchByLoginId = gblnSearchByLoginIDSetting
 
-            퀔큵 = UserSettings.GetValueFromKey(퀎큸, UserSettings.SearchByFirstName, True)
+            gblnSearchByFirstNameSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.SearchByFirstName, True)
             ' The first-name search flag is pushed into the search control as well.
-            LoginBackOfficeIdControl.User.SearchByFirstName = 퀔큵
+            LoginBackOfficeIdControl.User.SearchByFirstName = gblnSearchByFirstNameSetting
 
-            퀔큃 = UserSettings.GetValueFromKey(퀎큸, UserSettings.SearchByLastName, True)
+            gblnSearchByLastNameSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.SearchByLastName, True)
             ' The last-name search flag is pushed into the search control as well.
-            LoginBackOfficeIdControl.User.SearchByLastName = 퀔큃
+            LoginBackOfficeIdControl.User.SearchByLastName = gblnSearchByLastNameSetting
             '************************************************
 
-            퀚퀑 = CLng(UserSettings.GetValueFromKey(퀎큸, UserSettings.MaxCacheUserCollectionCount, 20000))
-            퀔쿿 = UserSettings.GetValueFromKey(퀎큸, UserSettings.ImpVolIntrestRate, 9)
-            퀔퀺 = UserSettings.GetValueFromKey(퀎큸, UserSettings.ImpVolDividentRate, 0)
+            glngMaxCacheUserCollectionCountSetting = CLng(UserSettings.GetValueFromKey(퀎큸, UserSettings.MaxCacheUserCollectionCount, 20000))
+            gintImpVolIntrestRateSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.ImpVolIntrestRate, 9)
+            gintImpVolDividentRateSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.ImpVolDividentRate, 0)
 
             'User senstitive options.
-            퀎큲 = UserSettings.GetValueFromKey(퀎큸, UserSettings.MultipleF6Allow, False)
-            퀔큒 = UserSettings.GetValueFromKey(퀎큸, UserSettings.TruncatePolicyAvgPrc, True)
-            퀚퀰 = UserSettings.GetValueFromKey(퀎큸, UserSettings.ThousandSeparator, False)
-            퀎큁 = UserSettings.GetValueFromKey(퀎큸, UserSettings.ShowAdminPopUp, True)
-            퀎퀬 = UserSettings.GetValueFromKey(퀎큸, UserSettings.DisableConfirmationPopUp, False)
+            gblnMultipleF6AllowSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.MultipleF6Allow, False)
+            gblnTruncatePolicyAvgPrcSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.TruncatePolicyAvgPrc, True)
+            gblnThousandSeparatorSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.ThousandSeparator, False)
+            gblnShowAdminPopUpSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.ShowAdminPopUp, True)
+            gblnDisableConfirmationPopUpSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.DisableConfirmationPopUp, False)
             ' Order entry keeps the client between orders when this is set.
             OrderEntry.BuySellControl.RETAIN_CLIENT = UserSettings.GetValueFromKey(퀎큸, UserSettings.RetainClient, False)
             ' The quote order-entry form mirrors the value just read, so this line has to stay
@@ -61,42 +61,42 @@ Partial Module 퀭
             frmQuoteOrderEntry.RETAIN_CLIENT = OrderEntry.BuySellControl.RETAIN_CLIENT
 
 
-            퀔퀂 = UserSettings.GetValueFromKey(퀎큸, UserSettings.ReportAccountPrefix, 퀿큺)
+            gstrReportAccountPrefixSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.ReportAccountPrefix, 퀿큺)
             ' The back-office control uses the same account prefix as the reports.
-            LoginBackOfficeIdControl.BackOffice.AccountPrefix = 퀔퀂
+            LoginBackOfficeIdControl.BackOffice.AccountPrefix = gstrReportAccountPrefixSetting
 
-            퀎퀆 = UserSettings.GetValueFromKey(퀎큸, UserSettings.RefreshBooksOnBroadcast, False)
-            퀎큠 = UserSettings.GetValueFromKey(퀎큸, UserSettings.RefreshMTMInNetPostion, False)
-            퀎쿾 = UserSettings.GetValueFromKey(퀎큸, UserSettings.ShowOnlineMTMPL, False)
-            퀎쿾 = False 'Despite enabling the FL the data shall not be visible in NP
+            gblnRefreshBooksOnBroadcastSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.RefreshBooksOnBroadcast, False)
+            gblnRefreshMTMInNetPostionSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.RefreshMTMInNetPostion, False)
+            gblnShowOnlineMTMPLSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.ShowOnlineMTMPL, False)
+            gblnShowOnlineMTMPLSetting = False 'Despite enabling the FL the data shall not be visible in NP
 
-            쿾쿻 = UserSettings.GetValueFromKey(퀎큸, UserSettings.FloatingIndices, False)
+            gblnFloatingIndicesSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.FloatingIndices, False)
 
-            쿾큒 = UserSettings.GetValueFromKey(퀎큸, UserSettings.ShowAdminOrderTradeMessage, False)
+            gblnShowAdminOrderTradeMessageSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.ShowAdminOrderTradeMessage, False)
 
-            쿾큗 = UserSettings.GetValueFromKey(퀎큸, UserSettings.HighlightedDecimal, 2)
-            쿾큅 = UserSettings.GetValueFromKey(퀎큸, UserSettings.BSECOMMDecimal, 2)
+            gintHighlightedDecimalSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.HighlightedDecimal, 2)
+            gintBSECOMMDecimalSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.BSECOMMDecimal, 2)
 
 
-            퀎퀔 = UserSettings.GetValueFromKey(퀎큸, UserSettings.DisplaySelectedContractInAdd, False)
+            gblnDisplaySelectedContractInAddSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.DisplaySelectedContractInAdd, False)
             ' This seeds the back-office id that order entry treats as coming from the previous
             ' order.
             OrderEntry.BuySellControl.BACKOFFICE_ID_OF_PREVIOUS_ORDER = UserSettings.GetValueFromKey(퀎큸, UserSettings.AccountCode, 퀿큺)
-            퀿퀈 = UserSettings.GetValueFromKey(퀎큸, UserSettings.DoNotCloseMWonLock, False)
-            퀚큤 = UserSettings.GetValueFromKey(퀎큸, UserSettings.SaveWindowLocationAndState, False)
-            퀚퀿 = UserSettings.GetValueFromKey(퀎큸, UserSettings.ShowDownloadScriptsWarningOnLogin, True)
+            gblnDoNotCloseMWonLockSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.DoNotCloseMWonLock, False)
+            gblnSaveWindowLocationAndStateSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.SaveWindowLocationAndState, False)
+            gblnShowDownloadScriptsWarningOnLoginSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.ShowDownloadScriptsWarningOnLogin, True)
 
-            퀿큃 = UserSettings.GetValueFromKey(퀎큸, UserSettings.ArbitrageOrderPriceType, Constants.General.ARBITRAGE_ORDERPRICE_TYPE_LTP)
-            퀿퀵 = UserSettings.GetValueFromKey(퀎큸, UserSettings.ArbitrageOrderVolumeType, Constants.General.ARBITRAGE_ORDERVOLUME_TYPE_FIXED)
-            퀿퀏 = UserSettings.GetValueFromKey(퀎큸, UserSettings.ArbitrageOrderVolumeValue, 퀿큺)
+            gstrArbitrageOrderPriceTypeSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.ArbitrageOrderPriceType, Constants.General.ARBITRAGE_ORDERPRICE_TYPE_LTP)
+            gstrArbitrageOrderVolumeTypeSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.ArbitrageOrderVolumeType, Constants.General.ARBITRAGE_ORDERVOLUME_TYPE_FIXED)
+            gstrArbitrageOrderVolumeValueSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.ArbitrageOrderVolumeValue, 퀿큺)
 
-            퀎퀙 = UserSettings.GetValueFromKey(퀎큸, UserSettings.ShowOrderDetails, False)
+            gblnShowOrderDetailsSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.ShowOrderDetails, False)
 
             퀔퀯 = UserSettings.GetValueFromKey(퀎큸, UserSettings.FocusOnOrderControl, 퀯퀀.oqty)
-            퀔큺 = UserSettings.GetValueFromKey(퀎큸, UserSettings.ShowSingleLineBroadCast, False)
-            퀔큲 = UserSettings.GetValueFromKey(퀎큸, UserSettings.SetSingleLineFontColourOnly, False)
+            gblnShowSingleLineBroadCastSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.ShowSingleLineBroadCast, False)
+            gblnSetSingleLineFontColourOnlySetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.SetSingleLineFontColourOnly, False)
 
-            퀔퀭 = UserSettings.GetValueFromKey(퀎큸, UserSettings.ShowExchangeMesages, False)
+            gblnShowExchangeMesagesSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.ShowExchangeMesages, False)
 
             ' This runs before the interactive font is chosen below, which prefers 퀚클 over the
             ' stored value when 퀚클 is set.
@@ -104,26 +104,26 @@ Partial Module 퀭
 
             '******************** FONT AND COLOR ******************
             If 퀚클 IsNot Nothing Then
-                쿾퀉 = 퀚클
-            Else : 쿾퀉 = UserSettings.GetValueFromKey(퀎큸, UserSettings.SelectedInteractiveMessageFont, Constants.General.INTERACTIVE_FONT)
+                gstrSelectedInteractiveMessageFontSetting = 퀚클
+            Else : gstrSelectedInteractiveMessageFontSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.SelectedInteractiveMessageFont, Constants.General.INTERACTIVE_FONT)
 
             End If
 
-            쿾큦 = UserSettings.GetValueFromKey(퀎큸, UserSettings.SelectedIndicesFont, Constants.General.INDICES_FONT)
-            쿾큁 = UserSettings.GetValueFromKey(퀎큸, UserSettings.BUYConfirmMsgColor, Constants.General.BUYConfirmMsgColor)
-            쿾퀬 = UserSettings.GetValueFromKey(퀎큸, UserSettings.SELLConfirmMsgColor, Constants.General.SELLConfirmMsgColor)
-            쿾퀅 = UserSettings.GetValueFromKey(퀎큸, UserSettings.BUYTradeMsgColor, Constants.General.BUYTradeMsgColor)
-            쿾큌 = UserSettings.GetValueFromKey(퀎큸, UserSettings.SELLTradeMsgColor, Constants.General.SELLTradeMsgColor)
+            gstrSelectedIndicesFontSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.SelectedIndicesFont, Constants.General.INDICES_FONT)
+            gstrBUYConfirmMsgColorSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.BUYConfirmMsgColor, Constants.General.BUYConfirmMsgColor)
+            gstrSELLConfirmMsgColorSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.SELLConfirmMsgColor, Constants.General.SELLConfirmMsgColor)
+            gstrBUYTradeMsgColorSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.BUYTradeMsgColor, Constants.General.BUYTradeMsgColor)
+            gstrSELLTradeMsgColorSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.SELLTradeMsgColor, Constants.General.SELLTradeMsgColor)
 
             '******************** FONT AND COLOR ******************
 
 
             '****************** MBP **************
 
-            쿾큉 = UserSettings.GetValueFromKey(퀎큸, UserSettings.MBPBuyFOREColor, Constants.General.MBPBUYColor)
-            쿾큝 = UserSettings.GetValueFromKey(퀎큸, UserSettings.MBPSellFOREColor, Constants.General.MBPSELLColor)
-            쿾큭 = UserSettings.GetValueFromKey(퀎큸, UserSettings.MBPBuyBackGroundColor, Constants.General.MBPBUYBackGroundColor)
-            퀔큕 = UserSettings.GetValueFromKey(퀎큸, UserSettings.MBPSellBackGroundColor, Constants.General.MBPSELLBackGroundColor)
+            gstrMBPBuyFOREColorSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.MBPBuyFOREColor, Constants.General.MBPBUYColor)
+            gstrMBPSellFOREColorSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.MBPSellFOREColor, Constants.General.MBPSELLColor)
+            gstrMBPBuyBackGroundColorSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.MBPBuyBackGroundColor, Constants.General.MBPBUYBackGroundColor)
+            gstrMBPSellBackGroundColorSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.MBPSellBackGroundColor, Constants.General.MBPSELLBackGroundColor)
 
             Globals.ZALVITROBackColor = UserSettings.GetValueFromKey(퀎큸, UserSettings.ConsolidatedMBPBSEBackColor, Constants.General.ConsolidatedMBPBSEBackColor)
             Globals.NSEBackColor = UserSettings.GetValueFromKey(퀎큸, UserSettings.ConsolidatedMBPNSEBackColor, Constants.General.ConsolidatedMBPNSEBackColor)
@@ -132,19 +132,19 @@ Partial Module 퀭
 
             '****************** MBP **************
 
-            퀔퀫 = UserSettings.GetValueFromKey(퀎큸, UserSettings.TimeInStatusStripDefault, True)
-            퀔퀘 = UserSettings.GetValueFromKey(퀎큸, UserSettings.DownloadClientMasterOnLogin, True)
-            퀔퀈 = UserSettings.GetValueFromKey(퀎큸, UserSettings.TimeInStatusStripForeGroundColor, 퀚큺)
-            퀔퀀 = UserSettings.GetValueFromKey(퀎큸, UserSettings.TimeInStatusStripBackGroundColor, 퀚큺)
+            gblnTimeInStatusStripDefaultSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.TimeInStatusStripDefault, True)
+            gblnDownloadClientMasterOnLoginSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.DownloadClientMasterOnLogin, True)
+            gstrTimeInStatusStripForeGroundColorSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.TimeInStatusStripForeGroundColor, 퀚큺)
+            gstrTimeInStatusStripBackGroundColorSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.TimeInStatusStripBackGroundColor, 퀚큺)
             '****************** STATUS STRIP **************
 
 
             퀔클 = UserSettings.GetValueFromKey(퀎큸, UserSettings.SetBlankBackOfficeId, False)
-            퀚퀣 = UserSettings.GetValueFromKey(퀎큸, UserSettings.UseColoredReports, False)
+            gblnUseColoredReportsSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.UseColoredReports, False)
             ' One stored flag drives colouring in all three list implementations.
-            InheritedList.InheritedList.USE_COLORS = 퀚퀣
-            InheritedList.InheritedVirtualListfast.USE_COLORS = 퀚퀣
-            FasTradeListview.ObjectListView.UseColor = 퀚퀣
+            InheritedList.InheritedList.USE_COLORS = gblnUseColoredReportsSetting
+            InheritedList.InheritedVirtualListfast.USE_COLORS = gblnUseColoredReportsSetting
+            FasTradeListview.ObjectListView.UseColor = gblnUseColoredReportsSetting
             '====Setting for Order Reentry 
             퀔큸 = UserSettings.GetValueFromKey(퀎큸, UserSettings.AlwaysOpenAllInNetPos, 0)
             퀔퀟 = UserSettings.GetValueFromKey(퀎큸, UserSettings.AlwaysOpenAllInOrdEntry, 0)
@@ -155,25 +155,25 @@ Partial Module 퀭
             퀔퀌 = UserSettings.GetValueFromKey(퀎큸, UserSettings.OADefFocusNo, 1)
             퀔퀍 = UserSettings.GetValueFromKey(퀎큸, UserSettings.CloseOnSubmit, 1)
             퀔퀦 = UserSettings.GetValueFromKey(퀎큸, UserSettings.EnableDPRCheck, 0)
-            퀔큎 = UserSettings.GetValueFromKey(퀎큸, UserSettings.BeepOnReject, 0)
+            gblnBeepOnRejectSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.BeepOnReject, 0)
             쿾퀃 = UserSettings.GetValueFromKey(퀎큸, UserSettings.IsOrdBkOwnOnF3, 0)
             쿾퀼 = UserSettings.GetValueFromKey(퀎큸, UserSettings.IsTrdBkOwnOnF8, 0)
             쿾큷 = UserSettings.GetValueFromKey(퀎큸, UserSettings.IsDefProInAuction, 1)
             '====Setting for filter Timeout
-            퀚퀂 = UserSettings.GetValueFromKey(퀎큸, UserSettings.FilterTimeOutSetting, 200)
+            gintFilterTimeOutSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.FilterTimeOutSetting, 200)
             쿾큀 = UserSettings.GetValueFromKey(퀎큸, UserSettings.IsOrderQtyBlnkOnOpen, 0)
             쿾퀑 = UserSettings.GetValueFromKey(퀎큸, UserSettings.IsDisableSymInOrdEntry, 1)
-            퀚퀮 = UserSettings.GetValueFromKey(퀎큸, UserSettings.ListViewColor, 퀚큺)
+            gstrListViewFontSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.ListViewColor, 퀚큺)
             퀔큱 = UserSettings.GetValueFromKey(퀎큸, UserSettings.RetainLastOrdDetailsOnSubmit, 0)
             ' ''=========================================================================
-            If String.IsNullOrWhiteSpace(퀚퀮) = False Then
+            If String.IsNullOrWhiteSpace(gstrListViewFontSetting) = False Then
                 ' The value is read as "font name,size,style code", for example "Arial,9,1" gives
                 ' Arial 9 pt Bold. Any other number of parts leaves the list font unchanged.
                 Dim ListViewColor() As String
                 ' A non-numeric style part makes CDbl throw outside the inner Try. The outer
                 ' handler then catches it, and every setting after this block is skipped for this
                 ' session.
-                ListViewColor = 퀚퀮.Split(","c)
+                ListViewColor = gstrListViewFontSetting.Split(","c)
                 If ListViewColor.Length = 3 Then
                     Dim nFontStyle As FontStyle = FontStyle.Regular
                     ' Only one style is applied. The codes 1, 2, 4 and 8 match the Bold, Italic,
@@ -207,13 +207,13 @@ Partial Module 퀭
             ' ''===============================================================================
 
             '==== Freeze KeyBooks
-            퀚큟 = UserSettings.GetValueFromKey(퀎큸, UserSettings.FreezeOrderKeyBooks, True)
-            퀚퀱 = UserSettings.GetValueFromKey(퀎큸, UserSettings.FreezeTradeKeyBooks, True)
-            퀚퀄 = UserSettings.GetValueFromKey(퀎큸, UserSettings.FreezeNetPtnKeyBooks, True)
-            퀚큯 = UserSettings.GetValueFromKey(퀎큸, UserSettings.FreezeKeyBooks, True)
-            퀚큇 = UserSettings.GetValueFromKey(퀎큸, UserSettings.FocusMWfrmBks, True)
-            퀚큍 = UserSettings.GetValueFromKey(퀎큸, UserSettings.ShowSquareOffInNetPosition, False)
-            퀚퀶 = UserSettings.GetValueFromKey(퀎큸, UserSettings.ShowCancelAllInOrderBook, True)
+            gblnFreezeOrderKeyBooksSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.FreezeOrderKeyBooks, True)
+            gblnFreezeTradeKeyBooksSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.FreezeTradeKeyBooks, True)
+            gblnFreezeNetPtnKeyBooksSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.FreezeNetPtnKeyBooks, True)
+            gblnFreezeKeyBooksSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.FreezeKeyBooks, True)
+            gblnFocusMWfrmBksSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.FocusMWfrmBks, True)
+            gblnShowSquareOffInNetPositionSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.ShowSquareOffInNetPosition, False)
+            gblnShowCancelAllInOrderBookSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.ShowCancelAllInOrderBook, True)
             '====
             '==== MultiLeg Markect Watch
 
@@ -222,16 +222,16 @@ Partial Module 퀭
             '====
             '==== FOE (FastTrack Order Entry)
 
-            퀿퀫 = UserSettings.GetValueFromKey(퀎큸, UserSettings.FastOrderEntry, False)
-            퀎퀅 = UserSettings.GetValueFromKey(퀎큸, UserSettings.BeepOnTrade, False)
-            퀎큌 = UserSettings.GetValueFromKey(퀎큸, UserSettings.DownloadTradesOnQuery, False)
+            gblnFastOrderEntrySetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.FastOrderEntry, False)
+            gblnBeepOnTradeSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.BeepOnTrade, False)
+            gblnDownloadTradesOnQuerySetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.DownloadTradesOnQuery, False)
             '====
 
 
-            퀔큚 = UserSettings.GetValueFromKey(퀎큸, UserSettings.RowSelectionChangeOnAR, True)
-            퀔퀃 = UserSettings.GetValueFromKey(퀎큸, UserSettings.DefaultOpenSearchPanelInBooks, False)
-            퀎큝 = UserSettings.GetValueFromKey(퀎큸, UserSettings.BeepOnOrder, False)
-            퀎큉 = UserSettings.GetValueFromKey(퀎큸, UserSettings.BeepOnTrigger, False)
+            gblnRowSelectionChangeOnARSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.RowSelectionChangeOnAR, True)
+            gblnDefaultOpenSearchPanelInBooksSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.DefaultOpenSearchPanelInBooks, False)
+            gblnBeepOnOrderSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.BeepOnOrder, False)
+            gblnBeepOnTriggerSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.BeepOnTrigger, False)
             ' The market-by-price form reads these as shared settings, so they apply to every
             ' window opened afterwards.
             frmMarketByPrice.ShowConciseMBP = UserSettings.GetValueFromKey(퀎큸, UserSettings.MBPConcise, False)
@@ -258,26 +258,26 @@ Partial Module 퀭
             '''''''
             퀔큰 = UserSettings.GetValueFromKey(퀎큸, UserSettings.DefaultIndices, 퀿큺)
 
-            쿾퀾 = UserSettings.GetValueFromKey(퀎큸, UserSettings.ResizeMainWindow, False)
+            gblnResizeMainWindowSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.ResizeMainWindow, False)
 
-            쿾큥 = UserSettings.GetValueFromKey(퀎큸, UserSettings.AutoShowExchangeTime, False)
-            퀚퀘 = UserSettings.GetValueFromKey(퀎큸, UserSettings.DisableNetposRefreshOnMenuClk, False)
+            gblnAutoShowExchangeTimeSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.AutoShowExchangeTime, False)
+            gblnDisableNetposRefreshOnMenuClkSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.DisableNetposRefreshOnMenuClk, False)
 
-            쿾큔 = UserSettings.GetValueFromKey(퀎큸, UserSettings.DefaultKeymap, 퀩())
-            퀚큓 = UserSettings.GetValueFromKey(퀎큸, UserSettings.AvgPrcDec, 2)
-            퀿큣 = UserSettings.GetValueFromKey(퀎큸, UserSettings.OpenWindowsInTab, True)
+            gstrDefaultKeymapSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.DefaultKeymap, 퀩())
+            gintAvgPrcDecSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.AvgPrcDec, 2)
+            gblnOpenWindowsInTabSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.OpenWindowsInTab, True)
             ' Tab-opening is also published to the GUI library, which reads its own copy of the
             ' flag.
-            GUI.Constants.gblnOpenInTab = 퀿큣
-            퀿쿼 = UserSettings.GetValueFromKey(퀎큸, UserSettings.OpenWindowsInLogin, False)
-            퀎큺 = UserSettings.GetValueFromKey(퀎큸, UserSettings.ShowAddScripControl, True)
+            GUI.Constants.gblnOpenInTab = gblnOpenWindowsInTabSetting
+            gblnOpenWindowsInLoginSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.OpenWindowsInLogin, False)
+            gblnShowAddScripControlSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.ShowAddScripControl, True)
             ' Set before the layout is loaded so FormDetails knows whether to persist window
             ' positions.
-            FormDetails.SaveWindowsLocationAndSize = 퀚큤
+            FormDetails.SaveWindowsLocationAndSize = gblnSaveWindowLocationAndStateSetting
 
             ' The window-layout table is opened and read only when saving window location and
             ' state is enabled.
-            If 퀚큤 Then
+            If gblnSaveWindowLocationAndStateSetting Then
                 UserWindowSettings.OpenTable(퀎큸, 쿾큯.UserId)
                 ' A layout list that already holds entries is kept, so calling this again does not
                 ' reload it from the table.

@@ -22,99 +22,99 @@ Namespace 큕
 
                 쿾큯.DefaultMWID = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.DefaultMarketWatch, "")
                 '487 online/offline user search
-                퀔큞 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.DelayInScripSearchInMW, DelayInScripSearch)
-                퀔큣 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.DelayInUserSearch, 퀶)
-                퀔쿼 = UserSettings.GetValueFromKey(퀎큸, UserSettingsSQL.SearchByLoginID, True)
+                glngDelayInScripSearchInMWSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.DelayInScripSearchInMW, DelayInScripSearch)
+                glngDelayInUserSearchSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.DelayInUserSearch, 퀶)
+                gblnSearchByLoginIDSetting = UserSettings.GetValueFromKey(퀎큸, UserSettingsSQL.SearchByLoginID, True)
                 ' The search-by flags come from the 퀎큸 store, not the SQL table used by the other
                 ' reads. They are copied to the control so both hold the same value.
-                LoginBackOfficeIdControl.User.SearchByLoginId = 퀔쿼
-                퀔큵 = UserSettings.GetValueFromKey(퀎큸, UserSettingsSQL.SearchByFirstName, True)
-                ' Kept in step with 퀔큵.
-                LoginBackOfficeIdControl.User.SearchByFirstName = 퀔큵
-                퀔큃 = UserSettings.GetValueFromKey(퀎큸, UserSettingsSQL.SearchByLastName, True)
-                ' Kept in step with 퀔큃.
-                LoginBackOfficeIdControl.User.SearchByLastName = 퀔큃
-                퀚퀑 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.MaxCacheUserCollectionCount, CStr(20000))
-                퀔쿿 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.ImpVolIntrestRate, CStr(9))
-                퀔퀺 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.ImpVolDividentRate, CStr(0))
+                LoginBackOfficeIdControl.User.SearchByLoginId = gblnSearchByLoginIDSetting
+                gblnSearchByFirstNameSetting = UserSettings.GetValueFromKey(퀎큸, UserSettingsSQL.SearchByFirstName, True)
+                ' Kept in step with gblnSearchByFirstNameSetting.
+                LoginBackOfficeIdControl.User.SearchByFirstName = gblnSearchByFirstNameSetting
+                gblnSearchByLastNameSetting = UserSettings.GetValueFromKey(퀎큸, UserSettingsSQL.SearchByLastName, True)
+                ' Kept in step with gblnSearchByLastNameSetting.
+                LoginBackOfficeIdControl.User.SearchByLastName = gblnSearchByLastNameSetting
+                glngMaxCacheUserCollectionCountSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.MaxCacheUserCollectionCount, CStr(20000))
+                gintImpVolIntrestRateSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.ImpVolIntrestRate, CStr(9))
+                gintImpVolDividentRateSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.ImpVolDividentRate, CStr(0))
                 '576/407 Truncate Policy avg prc
-                퀔큒 = UserSettings.GetValueFromKey(퀎큸, UserSettingsSQL.TruncatePolicyAvgPrc, True)
+                gblnTruncatePolicyAvgPrcSetting = UserSettings.GetValueFromKey(퀎큸, UserSettingsSQL.TruncatePolicyAvgPrc, True)
                 '527 thousand separator
-                퀚퀰 = UserSettings.GetValueFromKey(퀎큸, UserSettingsSQL.ThousandSeparator, False)
+                gblnThousandSeparatorSetting = UserSettings.GetValueFromKey(퀎큸, UserSettingsSQL.ThousandSeparator, False)
                 '552/388 Multiple F6 allow
 
-                퀎큲 = UserSettings.GetValueFromKey(퀎큸, UserSettingsSQL.MultipleF6Allow, False)
+                gblnMultipleF6AllowSetting = UserSettings.GetValueFromKey(퀎큸, UserSettingsSQL.MultipleF6Allow, False)
                 '604 disable admin popup
-                퀎큁 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.ShowAdminPopUp, CStr(True))
-                퀎퀬 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.DisableConfirmationPopUp, CStr(False))
+                gblnShowAdminPopUpSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.ShowAdminPopUp, CStr(True))
+                gblnDisableConfirmationPopUpSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.DisableConfirmationPopUp, CStr(False))
                 '725 open windows in Login
-                퀿쿼 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.OpenWindowsInLogin, CStr(False))
-                퀔퀂 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.ReportAccountPrefix, "")
+                gblnOpenWindowsInLoginSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.OpenWindowsInLogin, CStr(False))
+                gstrReportAccountPrefixSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.ReportAccountPrefix, "")
                 ' The control receives the same prefix, which is empty when none is stored.
-                LoginBackOfficeIdControl.BackOffice.AccountPrefix = 퀔퀂
-                퀎퀆 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.RefreshBooksOnBroadcast, CStr(False))
-                퀎큠 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.RefreshMTMInNetPostion, CStr(False))
-                퀎쿾 = False
-                퀎쿾 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.ShowOnlineMTMPL, CStr(False))
-                쿾쿻 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.FloatingIndices, CStr(False))
-                쿾큒 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.ShowAdminOrderTradeMessage, CStr(False))
-                쿾큗 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.HighlightedDecimal, CStr(2))
-                쿾큅 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.HighlightedDecimal, CStr(2))
-                퀎퀔 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.DisplaySelectedContractInAdd, CStr(False))
+                LoginBackOfficeIdControl.BackOffice.AccountPrefix = gstrReportAccountPrefixSetting
+                gblnRefreshBooksOnBroadcastSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.RefreshBooksOnBroadcast, CStr(False))
+                gblnRefreshMTMInNetPostionSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.RefreshMTMInNetPostion, CStr(False))
+                gblnShowOnlineMTMPLSetting = False
+                gblnShowOnlineMTMPLSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.ShowOnlineMTMPL, CStr(False))
+                gblnFloatingIndicesSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.FloatingIndices, CStr(False))
+                gblnShowAdminOrderTradeMessageSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.ShowAdminOrderTradeMessage, CStr(False))
+                gintHighlightedDecimalSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.HighlightedDecimal, CStr(2))
+                gintBSECOMMDecimalSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.HighlightedDecimal, CStr(2))
+                gblnDisplaySelectedContractInAddSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.DisplaySelectedContractInAdd, CStr(False))
                 ' Defaults to an empty code when nothing is stored.
                 OrderEntry.BuySellControl.BACKOFFICE_ID_OF_PREVIOUS_ORDER = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.AccountCode, "")
 
 
-                퀿퀈 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.DoNotCloseMWonLock, CStr(False))
+                gblnDoNotCloseMWonLockSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.DoNotCloseMWonLock, CStr(False))
 
-                퀚큤 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.SaveWindowLocationAndState, CStr(False))
-
-
-                퀚퀿 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.ShowDownloadScriptsWarningOnLogin, CStr(True))
-
-                퀿큃 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.ArbitrageOrderPriceType, Constants.General.ARBITRAGE_ORDERPRICE_TYPE_LTP)
-
-                퀿퀵 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.ArbitrageOrderVolumeType, Constants.General.ARBITRAGE_ORDERVOLUME_TYPE_FIXED)
-
-                퀿퀏 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.ArbitrageOrderVolumeValue, "")
-
-                퀎퀙 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.ShowOrderDetails, CStr(False))
-
-                퀔큺 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.ShowSingleLineBroadCast, CStr(False))
-
-                퀔큲 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.SetSingleLineFontColourOnly, CStr(False))
-
-                퀔퀭 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.ShowExchangeMesages, CStr(False))
-
-                쿾퀉 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.SelectedInteractiveMessageFont, Constants.General.INTERACTIVE_FONT)
-
-                쿾큦 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.SelectedIndicesFont, Constants.General.INDICES_FONT)
+                gblnSaveWindowLocationAndStateSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.SaveWindowLocationAndState, CStr(False))
 
 
-                쿾큁 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.BUYConfirmMsgColor, Constants.General.BUYConfirmMsgColor)
-                쿾퀬 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.SELLConfirmMsgColor, Constants.General.SELLConfirmMsgColor)
-                쿾퀅 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.BUYTradeMsgColor, Constants.General.BUYTradeMsgColor)
-                쿾큌 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.SELLTradeMsgColor, Constants.General.SELLTradeMsgColor)
-                쿾큉 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.MBPBuyFOREColor, Constants.General.MBPBUYColor)
-                쿾큝 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.MBPSellFOREColor, Constants.General.MBPSELLColor)
-                쿾큭 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.MBPBuyBackGroundColor, Constants.General.MBPBUYBackGroundColor)
-                퀔큕 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.MBPSellBackGroundColor, Constants.General.MBPSELLBackGroundColor)
+                gblnShowDownloadScriptsWarningOnLoginSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.ShowDownloadScriptsWarningOnLogin, CStr(True))
 
-                퀔퀫 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.TimeInStatusStripDefault, CStr(True))
-                퀔퀘 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.DownloadClientMasterOnLogin, CStr(True))
-                퀔퀈 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.TimeInStatusStripForeGroundColor, "")
-                퀔퀀 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.TimeInStatusStripBackGroundColor, "")
+                gstrArbitrageOrderPriceTypeSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.ArbitrageOrderPriceType, Constants.General.ARBITRAGE_ORDERPRICE_TYPE_LTP)
+
+                gstrArbitrageOrderVolumeTypeSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.ArbitrageOrderVolumeType, Constants.General.ARBITRAGE_ORDERVOLUME_TYPE_FIXED)
+
+                gstrArbitrageOrderVolumeValueSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.ArbitrageOrderVolumeValue, "")
+
+                gblnShowOrderDetailsSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.ShowOrderDetails, CStr(False))
+
+                gblnShowSingleLineBroadCastSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.ShowSingleLineBroadCast, CStr(False))
+
+                gblnSetSingleLineFontColourOnlySetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.SetSingleLineFontColourOnly, CStr(False))
+
+                gblnShowExchangeMesagesSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.ShowExchangeMesages, CStr(False))
+
+                gstrSelectedInteractiveMessageFontSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.SelectedInteractiveMessageFont, Constants.General.INTERACTIVE_FONT)
+
+                gstrSelectedIndicesFontSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.SelectedIndicesFont, Constants.General.INDICES_FONT)
+
+
+                gstrBUYConfirmMsgColorSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.BUYConfirmMsgColor, Constants.General.BUYConfirmMsgColor)
+                gstrSELLConfirmMsgColorSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.SELLConfirmMsgColor, Constants.General.SELLConfirmMsgColor)
+                gstrBUYTradeMsgColorSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.BUYTradeMsgColor, Constants.General.BUYTradeMsgColor)
+                gstrSELLTradeMsgColorSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.SELLTradeMsgColor, Constants.General.SELLTradeMsgColor)
+                gstrMBPBuyFOREColorSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.MBPBuyFOREColor, Constants.General.MBPBUYColor)
+                gstrMBPSellFOREColorSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.MBPSellFOREColor, Constants.General.MBPSELLColor)
+                gstrMBPBuyBackGroundColorSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.MBPBuyBackGroundColor, Constants.General.MBPBUYBackGroundColor)
+                gstrMBPSellBackGroundColorSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.MBPSellBackGroundColor, Constants.General.MBPSELLBackGroundColor)
+
+                gblnTimeInStatusStripDefaultSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.TimeInStatusStripDefault, CStr(True))
+                gblnDownloadClientMasterOnLoginSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.DownloadClientMasterOnLogin, CStr(True))
+                gstrTimeInStatusStripForeGroundColorSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.TimeInStatusStripForeGroundColor, "")
+                gstrTimeInStatusStripBackGroundColorSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.TimeInStatusStripBackGroundColor, "")
                 퀔클 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.SetBlankBackOfficeId, False)
-                퀚퀣 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.UseColoredReports, False)
+                gblnUseColoredReportsSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.UseColoredReports, False)
                 ' The same flag is pushed to all three list types so they colour alike.
-                InheritedList.InheritedList.USE_COLORS = 퀚퀣
-                InheritedList.InheritedVirtualListfast.USE_COLORS = 퀚퀣
-                FasTradeListview.ObjectListView.UseColor = 퀚퀣
-                퀚퀮 = UserSettings.GetValueFromKey(퀎큸, UserSettings.ListViewColor, "")
+                InheritedList.InheritedList.USE_COLORS = gblnUseColoredReportsSetting
+                InheritedList.InheritedVirtualListfast.USE_COLORS = gblnUseColoredReportsSetting
+                FasTradeListview.ObjectListView.UseColor = gblnUseColoredReportsSetting
+                gstrListViewFontSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.ListViewColor, "")
 
                 ' An empty or blank value leaves the list font unchanged.
-                If (Not String.IsNullOrWhiteSpace(퀚퀮)) Then
-                    Dim fontParts() As String = 퀚퀮.Split(",")
+                If (Not String.IsNullOrWhiteSpace(gstrListViewFontSetting)) Then
+                    Dim fontParts() As String = gstrListViewFontSetting.Split(",")
                     ' The value is expected as "name,size,style". Any other number of
                     ' comma-separated parts is ignored and the current font is kept.
                     If (fontParts.Length = 3) Then
@@ -149,29 +149,29 @@ Namespace 큕
 
                 End If
 
-                퀚큟 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.FreezeOrderKeyBooks, CStr(True))
-                퀚퀱 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.FreezeTradeKeyBooks, CStr(True))
-                퀚퀄 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.FreezeNetPtnKeyBooks, CStr(True))
-                퀚큯 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.FreezeKeyBooks, CStr(True))
-                퀚큇 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.FocusMWfrmBks, CStr(True))
-                퀚큍 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.ShowSquareOffInNetPosition, CStr(False))
-                퀚퀶 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.ShowCancelAllInOrderBook, CStr(True))
+                gblnFreezeOrderKeyBooksSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.FreezeOrderKeyBooks, CStr(True))
+                gblnFreezeTradeKeyBooksSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.FreezeTradeKeyBooks, CStr(True))
+                gblnFreezeNetPtnKeyBooksSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.FreezeNetPtnKeyBooks, CStr(True))
+                gblnFreezeKeyBooksSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.FreezeKeyBooks, CStr(True))
+                gblnFocusMWfrmBksSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.FocusMWfrmBks, CStr(True))
+                gblnShowSquareOffInNetPositionSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.ShowSquareOffInNetPosition, CStr(False))
+                gblnShowCancelAllInOrderBookSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.ShowCancelAllInOrderBook, CStr(True))
 
                 ' Sets type-level values on frmMultiLegMW rather than on an instance.
                 frmMultiLegMW.SHOW_HEADER = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.ShowHeader, CStr(True))
                 frmMultiLegMW.SHOW_TITLE_BAR = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.ShowTitleBar, CStr(True))
 
-                퀿퀫 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.FastOrderEntry, CStr(False))
-                퀎퀅 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.BeepOnTrade, CStr(False))
+                gblnFastOrderEntrySetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.FastOrderEntry, CStr(False))
+                gblnBeepOnTradeSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.BeepOnTrade, CStr(False))
 
-                퀔큎 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.BeepOnReject, CStr(False))
-                퀎큌 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.DownloadTradesOnQuery, CStr(False))
-                퀔큚 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.RowSelectionChangeOnAR, CStr(True))
+                gblnBeepOnRejectSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.BeepOnReject, CStr(False))
+                gblnDownloadTradesOnQuerySetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.DownloadTradesOnQuery, CStr(False))
+                gblnRowSelectionChangeOnARSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.RowSelectionChangeOnAR, CStr(True))
 
-                퀔퀃 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.DefaultOpenSearchPanelInBooks, CStr(False))
-                퀎큝 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.BeepOnOrder, CStr(False))
+                gblnDefaultOpenSearchPanelInBooksSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.DefaultOpenSearchPanelInBooks, CStr(False))
+                gblnBeepOnOrderSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.BeepOnOrder, CStr(False))
 
-                퀎큉 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.BeepOnTrigger, CStr(False))
+                gblnBeepOnTriggerSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.BeepOnTrigger, CStr(False))
 
                 ' Stored values are text and are converted on assignment. The MBPHideGridLines key
                 ' below feeds three separate forms.
@@ -196,24 +196,24 @@ Namespace 큕
                 MultiLegMW.MWRef.ShowSymbolColor = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.ShowSymbolColor, CStr(False))
                 퀔큰 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.DefaultIndices, "")
 
-                쿾퀾 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.ResizeMainWindow, CStr(False))
+                gblnResizeMainWindowSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.ResizeMainWindow, CStr(False))
 
-                쿾큔 = UserSettings.GetValueFromKey(퀎큸, UserSettings.DefaultKeymap, CStr(1))
-                쿾큥 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.AutoShowExchangeTime, CStr(False))
+                gstrDefaultKeymapSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.DefaultKeymap, CStr(1))
+                gblnAutoShowExchangeTimeSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.AutoShowExchangeTime, CStr(False))
 
-                퀚퀘 = UserSettings.GetValueFromKey(퀎큸, UserSettings.DisableNetposRefreshOnMenuClk, False)
+                gblnDisableNetposRefreshOnMenuClkSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.DisableNetposRefreshOnMenuClk, False)
 
-                퀿큣 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.OpenWindowsInTab, CStr(True))
+                gblnOpenWindowsInTabSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.OpenWindowsInTab, CStr(True))
                 ' Mirrored into GUI.Constants so both hold the same value.
-                GUI.Constants.gblnOpenInTab = 퀿큣
+                GUI.Constants.gblnOpenInTab = gblnOpenWindowsInTabSetting
 
-                퀚큓 = UserSettings.GetValueFromKey(퀎큸, UserSettingsSQL.AvgPrcDec, CStr(2))
+                gintAvgPrcDecSetting = UserSettings.GetValueFromKey(퀎큸, UserSettingsSQL.AvgPrcDec, CStr(2))
 
-                퀎큺 = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.ShowAddScripControl, CStr(True))
+                gblnShowAddScripControlSetting = UserSettingsSQL.GetValueFromKey(퀚퀦, UserSettingsSQL.ShowAddScripControl, CStr(True))
 
-                ' This must follow the read of 퀚큤, which it mirrors.
-                GUI.FormDetails.SaveWindowsLocationAndSize = 퀚큤
-                If (퀚큤) Then
+                ' This must follow the read of gblnSaveWindowLocationAndStateSetting, which it mirrors.
+                GUI.FormDetails.SaveWindowsLocationAndSize = gblnSaveWindowLocationAndStateSetting
+                If (gblnSaveWindowLocationAndStateSetting) Then
                     ' Opens the window table for the same user before reading positions from it.
                     UserWindowSettingsSQL.OpenTable(퀚퀦, 쿾큯.UserId)
                     ' Positions already held in memory win over the stored ones. They are only
@@ -236,7 +236,7 @@ Namespace 큕
                 쿾퀃 = UserSettings.GetValueFromKey(퀎큸, UserSettings.IsOrdBkOwnOnF3, CStr(0))
                 쿾퀼 = UserSettings.GetValueFromKey(퀎큸, UserSettings.IsTrdBkOwnOnF8, CStr(0))
                 쿾큷 = UserSettings.GetValueFromKey(퀎큸, UserSettings.IsDefProInAuction, CStr(1))
-                퀚퀂 = UserSettings.GetValueFromKey(퀎큸, UserSettings.FilterTimeOutSetting, CStr(200))
+                gintFilterTimeOutSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.FilterTimeOutSetting, CStr(200))
 
                 쿾큀 = UserSettings.GetValueFromKey(퀎큸, UserSettings.IsOrderQtyBlnkOnOpen, CStr(0))
                 쿾퀑 = UserSettings.GetValueFromKey(퀎큸, UserSettings.IsDisableSymInOrdEntry, CStr(1))
@@ -256,8 +256,8 @@ Namespace 큕
         ''' </summary>
         Public Sub 퀛()
             Try
-                퀔큥 = UserSettings.GetValueFromKey(퀎큸, UserSettings.FitToColumn, CStr(False))
-                퀔큔 = UserSettings.GetValueFromKey(퀎큸, UserSettings.FitToHeaderData, CStr(False))
+                gblnFitToColumnSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.FitToColumn, CStr(False))
+                gblnFitToHeaderDataSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.FitToHeaderData, CStr(False))
                 퀔퀳 = True
             Catch ex As Exception
                 ' On failure 퀔퀳 keeps its previous value.

@@ -28,7 +28,7 @@ Partial Friend Module 퀭
     ''' </summary>
     Private Declare Function 큕 Lib "user32" Alias "SetFocus" (ByVal hWnd As IntPtr) As IntPtr
 
-    Public 퀎큈 As String
+    Public gstrDefaultMarketSetting As String
 
     ''' <summary>
     ''' This function is used for setting all existing Expirydates to the Search Control
@@ -38,7 +38,7 @@ Partial Friend Module 퀭
         ' Expiry dates are set only for a valid exchange. Errors are logged and the control keeps
         ' its old list.
         Try
-            If 쿾큇.IsValidExchange(쿾큇.GetExchangeId(퀎큈)) Then ctlSearch.ExpiryDates = 쿾퀸.FetchScriptExpiryDates(쿾큇.GetExchangeId(퀎큈), 퀈())
+            If 쿾큇.IsValidExchange(쿾큇.GetExchangeId(gstrDefaultMarketSetting)) Then ctlSearch.ExpiryDates = 쿾퀸.FetchScriptExpiryDates(쿾큇.GetExchangeId(gstrDefaultMarketSetting), 퀈())
         Catch ex As Exception
             Logger.WriteLog(큪퀅() & ex.Message)
         End Try

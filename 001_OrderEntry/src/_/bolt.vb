@@ -30,87 +30,87 @@ Partial Module 퀭
     Public 퀔큊 As Finisar.SQLite.SQLiteConnection
     Friend 퀎큸 As Finisar.SQLite.SQLiteConnection
 
-    Public 쿾큔 As String
-    Public 쿾큥 As Boolean
-    Public 쿾큦 As String
-    Public 쿾쿻 As Boolean
+    Public gstrDefaultKeymapSetting As String
+    Public gblnAutoShowExchangeTimeSetting As Boolean
+    Public gstrSelectedIndicesFontSetting As String
+    Public gblnFloatingIndicesSetting As Boolean
 
-    Public 쿾퀉 As String
-    Public 쿾큁 As String
-    Public 쿾퀬 As String
-    Public 쿾퀅 As String
-    Public 쿾큌 As String
-    Public 쿾큉 As String
-    Public 쿾큝 As String
-    Public 쿾큭 As String
-    Public 퀔큕 As String
+    Public gstrSelectedInteractiveMessageFontSetting As String
+    Public gstrBUYConfirmMsgColorSetting As String
+    Public gstrSELLConfirmMsgColorSetting As String
+    Public gstrBUYTradeMsgColorSetting As String
+    Public gstrSELLTradeMsgColorSetting As String
+    Public gstrMBPBuyFOREColorSetting As String
+    Public gstrMBPSellFOREColorSetting As String
+    Public gstrMBPBuyBackGroundColorSetting As String
+    Public gstrMBPSellBackGroundColorSetting As String
 
-    Public 쿾큒 As Boolean
-    Public 쿾큅 As Integer
-    Public 쿾큗 As Integer
-    Public 쿾퀾 As Boolean
+    Public gblnShowAdminOrderTradeMessageSetting As Boolean
+    Public gintBSECOMMDecimalSetting As Integer
+    Public gintHighlightedDecimalSetting As Integer
+    Public gblnResizeMainWindowSetting As Boolean
 
 #Region "Boolean Settings"
 
-    Public 퀔쿼 As Boolean
-    Public 퀔큵 As Boolean
-    Public 퀔큃 As Boolean
+    Public gblnSearchByLoginIDSetting As Boolean
+    Public gblnSearchByFirstNameSetting As Boolean
+    Public gblnSearchByLastNameSetting As Boolean
     Public 퀔퀏 As Boolean
     Public 퀔퀐 As Boolean
-    Public 퀔큺 As Boolean
-    Public 퀔큲 As Boolean
-    Public 퀔퀭 As Boolean
-    Public 퀔큎 As Boolean
-    Public 퀔큚 As Boolean
-    Public 퀔퀃 As Boolean
-    Public 퀔큥 As Boolean
-    Public 퀔큔 As Boolean
-    Public 퀔쿽 As Boolean
-    Public 퀔크 As Boolean
-    Public 퀔큒 As Boolean
+    Public gblnShowSingleLineBroadCastSetting As Boolean
+    Public gblnSetSingleLineFontColourOnlySetting As Boolean
+    Public gblnShowExchangeMesagesSetting As Boolean
+    Public gblnBeepOnRejectSetting As Boolean
+    Public gblnRowSelectionChangeOnARSetting As Boolean
+    Public gblnDefaultOpenSearchPanelInBooksSetting As Boolean
+    Public gblnFitToColumnSetting As Boolean
+    Public gblnFitToHeaderDataSetting As Boolean
+    Public gblnFitToColumnAllSetting As Boolean
+    Public gblnFitToHeaderDataAllSetting As Boolean
+    Public gblnTruncatePolicyAvgPrcSetting As Boolean
 
 #End Region
 
-    Public 퀔퀘 As Boolean
+    Public gblnDownloadClientMasterOnLoginSetting As Boolean
     Public 퀔퀲 As Boolean
 
-    Public 퀔큞 As Long
-    Public 퀔큣 As Long
+    Public glngDelayInScripSearchInMWSetting As Long
+    Public glngDelayInUserSearchSetting As Long
     Private 퀔퀽 As Integer
-    Public 퀔퀫 As Boolean
-    Public 퀔퀈 As String
-    Public 퀔퀀 As String
-    Public 퀔퀂 As String
+    Public gblnTimeInStatusStripDefaultSetting As Boolean
+    Public gstrTimeInStatusStripForeGroundColorSetting As String
+    Public gstrTimeInStatusStripBackGroundColorSetting As String
+    Public gstrReportAccountPrefixSetting As String
 
-    Public 퀔쿿 As Integer
-    Public 퀔퀺 As Integer
+    Public gintImpVolIntrestRateSetting As Integer
+    Public gintImpVolDividentRateSetting As Integer
 
-    Public 퀚퀘 As Boolean
-    Public 퀚퀂 As Integer
-    Public 퀚큤 As Boolean
-    Public 퀚큍 As Boolean
-    Public 퀚퀶 As Boolean
-    Public 퀚퀣 As Boolean
-    Public 퀚퀮 As String
-    Public 퀚큓 As Integer
-    Public 퀚퀰 As Boolean
-    Public 퀚퀿 As Boolean
-    Public 퀚큟 As Boolean
-    Public 퀚퀱 As Boolean
-    Public 퀚퀄 As Boolean
-    Public 퀚큯 As Boolean
-    Public 퀚퀑 As Long
+    Public gblnDisableNetposRefreshOnMenuClkSetting As Boolean
+    Public gintFilterTimeOutSetting As Integer
+    Public gblnSaveWindowLocationAndStateSetting As Boolean
+    Public gblnShowSquareOffInNetPositionSetting As Boolean
+    Public gblnShowCancelAllInOrderBookSetting As Boolean
+    Public gblnUseColoredReportsSetting As Boolean
+    Public gstrListViewFontSetting As String
+    Public gintAvgPrcDecSetting As Integer
+    Public gblnThousandSeparatorSetting As Boolean
+    Public gblnShowDownloadScriptsWarningOnLoginSetting As Boolean
+    Public gblnFreezeOrderKeyBooksSetting As Boolean
+    Public gblnFreezeTradeKeyBooksSetting As Boolean
+    Public gblnFreezeNetPtnKeyBooksSetting As Boolean
+    Public gblnFreezeKeyBooksSetting As Boolean
+    Public glngMaxCacheUserCollectionCountSetting As Long
 
-    Public 퀎퀆 As Boolean
-    Public 퀎큠 As Boolean
-    Public 퀎쿾 As Boolean
-    Public 퀎퀔 As Boolean
-    Public 퀎큁 As Boolean
-    Public 퀎퀬 As Boolean
-    Public 퀎퀅 As Boolean
-    Public 퀎큌 As Boolean
-    Public 퀎큉 As Boolean
-    Public 퀎큝 As Boolean
+    Public gblnRefreshBooksOnBroadcastSetting As Boolean
+    Public gblnRefreshMTMInNetPostionSetting As Boolean
+    Public gblnShowOnlineMTMPLSetting As Boolean
+    Public gblnDisplaySelectedContractInAddSetting As Boolean
+    Public gblnShowAdminPopUpSetting As Boolean
+    Public gblnDisableConfirmationPopUpSetting As Boolean
+    Public gblnBeepOnTradeSetting As Boolean
+    Public gblnDownloadTradesOnQuerySetting As Boolean
+    Public gblnBeepOnTriggerSetting As Boolean
+    Public gblnBeepOnOrderSetting As Boolean
 
     Private Declare Function SetFocus Lib "user32" (ByVal hWnd As IntPtr) As IntPtr
 
@@ -243,20 +243,20 @@ Partial Module 퀭
         Logger.WriteLog(builder.ToString(), True)
     End Sub
 
-    Public 퀿퀫 As Boolean
+    Public gblnFastOrderEntrySetting As Boolean
 
-    Public 퀿퀈 As Boolean
+    Public gblnDoNotCloseMWonLockSetting As Boolean
 
-    Public 퀎퀙 As Boolean
+    Public gblnShowOrderDetailsSetting As Boolean
 
-    Public 퀿쿼 As Boolean
+    Public gblnOpenWindowsInLoginSetting As Boolean
 
-    Public 퀿큃 As String
-    Public 퀿퀵 As String
-    Public 퀿퀏 As String
-    Public 퀎큲 As Boolean
+    Public gstrArbitrageOrderPriceTypeSetting As String
+    Public gstrArbitrageOrderVolumeTypeSetting As String
+    Public gstrArbitrageOrderVolumeValueSetting As String
+    Public gblnMultipleF6AllowSetting As Boolean
 
-    Public 퀿큣 As Boolean
+    Public gblnOpenWindowsInTabSetting As Boolean
 
     ''' <summary>
     ''' 퀎퀌 or 퀎퀍 selects the SQL Server store. Otherwise settings go to the SQLite store.
@@ -277,12 +277,12 @@ Partial Module 퀭
     ''' Expects 쿾큯 to be set and 퀎큸 opened by the caller, since neither is checked here.
     ''' </summary>
     Public Sub 큡()
-        UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.FitToColumn, 퀔큥.ToString)
-        UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.FitToHeaderData, 퀔큔.ToString)
+        UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.FitToColumn, gblnFitToColumnSetting.ToString)
+        UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.FitToHeaderData, gblnFitToHeaderDataSetting.ToString)
     End Sub
     Public Sub 큳()
-        UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.FitToColumnAll, 퀔쿽.ToString)
-        UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.FitToHeaderDataAll, 퀔크.ToString)
+        UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.FitToColumnAll, gblnFitToColumnAllSetting.ToString)
+        UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.FitToHeaderDataAll, gblnFitToHeaderDataAllSetting.ToString)
     End Sub
 
     ''' <summary>
@@ -303,72 +303,72 @@ Partial Module 퀭
                 UserSettingsSQL.OpenTable(퀚퀦, 쿾큯.UserId)
             End If
 
-            ' A blank default market falls back to the NSE exchange string. If 퀎큈 is Nothing, Trim
+            ' A blank default market falls back to the NSE exchange string. If gstrDefaultMarketSetting is Nothing, Trim
             ' throws and nothing at all is saved.
-            If 퀎큈.Trim.Length <= 0 Then
-                퀎큈 = 쿾큇.GetExchangeString(Constants.General.EX_NSE_VALUE)
+            If gstrDefaultMarketSetting.Trim.Length <= 0 Then
+                gstrDefaultMarketSetting = 쿾큇.GetExchangeString(Constants.General.EX_NSE_VALUE)
             End If
 
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.DefaultMarket, 퀎큈)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.DefaultMarket, gstrDefaultMarketSetting)
             UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.DefaultMarketWatch, 쿾큯.DefaultMWID)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.DelayInScripSearchInMW, 퀔큞)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.DelayInUserSearch, 퀔큣)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.SearchByLoginID, 퀔쿼)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.SearchByFirstName, 퀔큵)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.SearchByLastName, 퀔큃)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.MaxCacheUserCollectionCount, 퀚퀑)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ImpVolIntrestRate, 퀔쿿)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ImpVolDividentRate, 퀔퀺)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ShowAdminPopUp, 퀎큁.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.TruncatePolicyAvgPrc, 퀔큒.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ThousandSeparator, 퀚퀰.ToString)
-            UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettingsSQL.MultipleF6Allow, 퀎큲.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.DisableConfirmationPopUp, 퀎퀬.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ShowDownloadScriptsWarningOnLogin, 퀚퀿.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ReportAccountPrefix, 퀔퀂)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.RefreshBooksOnBroadcast, 퀎퀆.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.RefreshMTMInNetPostion, 퀎큠.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ShowOnlineMTMPL, 퀎쿾.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.FilterTimeOutSetting, 퀚퀂)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.FloatingIndices, 쿾쿻.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ShowAdminOrderTradeMessage, 쿾큒.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.HighlightedDecimal, 쿾큗.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.BSECOMMDecimal, 쿾큅.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.DisplaySelectedContractInAdd, 퀎퀔.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.DoNotCloseMWonLock, 퀿퀈.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.SaveWindowLocationAndState, 퀚큤.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ArbitrageOrderPriceType, 퀿큃)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ArbitrageOrderVolumeType, 퀿퀵)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ArbitrageOrderVolumeValue, 퀿퀏)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ShowOrderDetails, 퀎퀙.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ShowSingleLineBroadCast, 퀔큺.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.SetSingleLineFontColourOnly, 퀔큲.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ShowExchangeMesages, 퀔퀭.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.SelectedInteractiveMessageFont, 쿾퀉.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.SelectedIndicesFont, 쿾큦.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.BUYConfirmMsgColor, 쿾큁.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.SELLConfirmMsgColor, 쿾퀬.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.BUYTradeMsgColor, 쿾퀅.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.SELLTradeMsgColor, 쿾큌.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.MBPBuyFOREColor, 쿾큉.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.MBPSellFOREColor, 쿾큝.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.MBPBuyBackGroundColor, 쿾큭.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.MBPSellBackGroundColor, 퀔큕.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.DelayInScripSearchInMW, glngDelayInScripSearchInMWSetting)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.DelayInUserSearch, glngDelayInUserSearchSetting)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.SearchByLoginID, gblnSearchByLoginIDSetting)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.SearchByFirstName, gblnSearchByFirstNameSetting)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.SearchByLastName, gblnSearchByLastNameSetting)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.MaxCacheUserCollectionCount, glngMaxCacheUserCollectionCountSetting)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ImpVolIntrestRate, gintImpVolIntrestRateSetting)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ImpVolDividentRate, gintImpVolDividentRateSetting)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ShowAdminPopUp, gblnShowAdminPopUpSetting.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.TruncatePolicyAvgPrc, gblnTruncatePolicyAvgPrcSetting.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ThousandSeparator, gblnThousandSeparatorSetting.ToString)
+            UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettingsSQL.MultipleF6Allow, gblnMultipleF6AllowSetting.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.DisableConfirmationPopUp, gblnDisableConfirmationPopUpSetting.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ShowDownloadScriptsWarningOnLogin, gblnShowDownloadScriptsWarningOnLoginSetting.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ReportAccountPrefix, gstrReportAccountPrefixSetting)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.RefreshBooksOnBroadcast, gblnRefreshBooksOnBroadcastSetting.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.RefreshMTMInNetPostion, gblnRefreshMTMInNetPostionSetting.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ShowOnlineMTMPL, gblnShowOnlineMTMPLSetting.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.FilterTimeOutSetting, gintFilterTimeOutSetting)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.FloatingIndices, gblnFloatingIndicesSetting.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ShowAdminOrderTradeMessage, gblnShowAdminOrderTradeMessageSetting.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.HighlightedDecimal, gintHighlightedDecimalSetting.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.BSECOMMDecimal, gintBSECOMMDecimalSetting.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.DisplaySelectedContractInAdd, gblnDisplaySelectedContractInAddSetting.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.DoNotCloseMWonLock, gblnDoNotCloseMWonLockSetting.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.SaveWindowLocationAndState, gblnSaveWindowLocationAndStateSetting.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ArbitrageOrderPriceType, gstrArbitrageOrderPriceTypeSetting)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ArbitrageOrderVolumeType, gstrArbitrageOrderVolumeTypeSetting)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ArbitrageOrderVolumeValue, gstrArbitrageOrderVolumeValueSetting)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ShowOrderDetails, gblnShowOrderDetailsSetting.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ShowSingleLineBroadCast, gblnShowSingleLineBroadCastSetting.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.SetSingleLineFontColourOnly, gblnSetSingleLineFontColourOnlySetting.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ShowExchangeMesages, gblnShowExchangeMesagesSetting.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.SelectedInteractiveMessageFont, gstrSelectedInteractiveMessageFontSetting.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.SelectedIndicesFont, gstrSelectedIndicesFontSetting.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.BUYConfirmMsgColor, gstrBUYConfirmMsgColorSetting.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.SELLConfirmMsgColor, gstrSELLConfirmMsgColorSetting.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.BUYTradeMsgColor, gstrBUYTradeMsgColorSetting.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.SELLTradeMsgColor, gstrSELLTradeMsgColorSetting.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.MBPBuyFOREColor, gstrMBPBuyFOREColorSetting.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.MBPSellFOREColor, gstrMBPSellFOREColorSetting.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.MBPBuyBackGroundColor, gstrMBPBuyBackGroundColorSetting.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.MBPSellBackGroundColor, gstrMBPSellBackGroundColorSetting.ToString)
             ' This value comes from the shared BuySellControl field rather than from a module
             ' field.
             UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.AccountCode, Global.OrderEntry.BuySellControl.BACKOFFICE_ID_OF_PREVIOUS_ORDER)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.TimeInStatusStripDefault, 퀔퀫.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.TimeInStatusStripForeGroundColor, 퀔퀈.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.TimeInStatusStripBackGroundColor, 퀔퀀.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.DownloadClientMasterOnLogin, 퀔퀘.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.BeepOnTrade, 퀎퀅.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.DownloadTradesOnQuery, 퀎큌.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.RowSelectionChangeOnAR, 퀔큚.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.DefaultOpenSearchPanelInBooks, 퀔퀃.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.FastOrderEntry, 퀿퀫.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.BeepOnReject, 퀔큎.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.BeepOnOrder, 퀎큝.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.BeepOnTrigger, 퀎큉.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.TimeInStatusStripDefault, gblnTimeInStatusStripDefaultSetting.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.TimeInStatusStripForeGroundColor, gstrTimeInStatusStripForeGroundColorSetting.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.TimeInStatusStripBackGroundColor, gstrTimeInStatusStripBackGroundColorSetting.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.DownloadClientMasterOnLogin, gblnDownloadClientMasterOnLoginSetting.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.BeepOnTrade, gblnBeepOnTradeSetting.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.DownloadTradesOnQuery, gblnDownloadTradesOnQuerySetting.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.RowSelectionChangeOnAR, gblnRowSelectionChangeOnARSetting.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.DefaultOpenSearchPanelInBooks, gblnDefaultOpenSearchPanelInBooksSetting.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.FastOrderEntry, gblnFastOrderEntrySetting.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.BeepOnReject, gblnBeepOnRejectSetting.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.BeepOnOrder, gblnBeepOnOrderSetting.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.BeepOnTrigger, gblnBeepOnTriggerSetting.ToString)
             UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ShowHeader, frmMultiLegMW_1.SHOW_HEADER)
             UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ShowTitleBar, frmMultiLegMW_1.SHOW_TITLE_BAR)
             UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.MBPConcise, frmMarketByPrice.ShowConciseMBP)
@@ -379,24 +379,24 @@ Partial Module 퀭
             UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.TradeTickerSellColor, TradeTickerSettings.SellColor)
             UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ShowSymbolColor, MultiLegMW.MWRef.ShowSymbolColor)
 
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.UseColoredReports, 퀚퀣)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ListViewFont, 퀚퀮)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.UseColoredReports, gblnUseColoredReportsSetting)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ListViewFont, gstrListViewFontSetting)
 
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.FreezeOrderKeyBooks, 퀚큟)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.FreezeTradeKeyBooks, 퀚퀱)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.FreezeNetPtnKeyBooks, 퀚퀄)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.FreezeKeyBooks, 퀚큯)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.FocusMWfrmBks, 퀚큇)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.FreezeOrderKeyBooks, gblnFreezeOrderKeyBooksSetting)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.FreezeTradeKeyBooks, gblnFreezeTradeKeyBooksSetting)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.FreezeNetPtnKeyBooks, gblnFreezeNetPtnKeyBooksSetting)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.FreezeKeyBooks, gblnFreezeKeyBooksSetting)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.FocusMWfrmBks, gblnFocusMWfrmBksSetting)
 
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ShowSquareOffInNetPosition, 퀚큍)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ShowCancelAllInOrderBook, 퀚퀶)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ResizeMainWindow, 쿾퀾)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.AutoShowExchangeTime, 쿾큥)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.DisableNetposRefreshOnMenuClk, 퀚퀘)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettings.DefaultKeymap, 쿾큔)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.AvgPrcDec, 퀚큓)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.OpenWindowsInTab, 퀿큣.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.OpenWindowsInLogin, 퀿쿼.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ShowSquareOffInNetPosition, gblnShowSquareOffInNetPositionSetting)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ShowCancelAllInOrderBook, gblnShowCancelAllInOrderBookSetting)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ResizeMainWindow, gblnResizeMainWindowSetting)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.AutoShowExchangeTime, gblnAutoShowExchangeTimeSetting)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.DisableNetposRefreshOnMenuClk, gblnDisableNetposRefreshOnMenuClkSetting)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettings.DefaultKeymap, gstrDefaultKeymapSetting)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.AvgPrcDec, gintAvgPrcDecSetting)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.OpenWindowsInTab, gblnOpenWindowsInTabSetting.ToString)
+            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.OpenWindowsInLogin, gblnOpenWindowsInLoginSetting.ToString)
             ' 퀚쿿 must be set by this point. If it is Nothing, the exception is caught and the
             ' function returns False, but every key above has already been written.
             UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.DefaultIndices, 퀚쿿.GetIndicesByTag)
@@ -421,12 +421,12 @@ Partial Module 퀭
                 End If
                 If Not 퀎퀌 AndAlso Not 퀎퀍 Then
                     UserSettings.OpenTable(퀎큸, 쿾큯.UserId)
-                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.ShowAddScripControl, 퀎큺.ToString)
+                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.ShowAddScripControl, gblnShowAddScripControlSetting.ToString)
                 Else
                     If 퀚퀦 Is Nothing OrElse 퀚퀦.State = ConnectionState.Closed Then
                         UserSettingsSQL.OpenTable(퀚퀦, 쿾큯.UserId)
                     End If
-                    UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettings.ShowAddScripControl, 퀎큺.ToString)
+                    UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettings.ShowAddScripControl, gblnShowAddScripControlSetting.ToString)
                 End If
             Catch ex As System.Exception
                 Dim trace As StackTrace
@@ -441,7 +441,7 @@ Partial Module 퀭
     End Sub
 
     ''' <summary>
-    ''' Window positions are saved only when 퀚큤 is on. Every error is swallowed without logging.
+    ''' Window positions are saved only when gblnSaveWindowLocationAndStateSetting is on. Every error is swallowed without logging.
     ''' </summary>
     Public Sub 큈()
         Try
@@ -449,7 +449,7 @@ Partial Module 퀭
                 Return
             End If
             If 퀎퀌 OrElse 퀎퀍 Then
-                If 퀚큤 Then
+                If gblnSaveWindowLocationAndStateSetting Then
                     ' The settings table is opened before the window table in both branches.
                     If 퀚퀦 Is Nothing OrElse 퀚퀦.State = ConnectionState.Closed Then
                         UserSettingsSQL.OpenTable(퀚퀦, 쿾큯.UserId)
@@ -458,7 +458,7 @@ Partial Module 퀭
                     UserWindowSettingsSQL.SaveWindowsLocationAndSize(퀚퀦, GUI.FormDetails.WindowsLocationAndSize, True)
                 End If
             Else
-                If 퀚큤 Then
+                If gblnSaveWindowLocationAndStateSetting Then
                     If 퀎큸 Is Nothing OrElse 퀎큸.State = ConnectionState.Closed Then
                         UserSettings.OpenTable(퀎큸, 쿾큯.UserId)
                     End If

@@ -164,9 +164,9 @@ Partial Public Class frmListBankTransactions
                 Me.cmbTrnsStatus.Items.Add(mStrStatus(iIndex, 1))
             Next
 
-            If Global.큕.퀭.쿾큯.UserType = Constants.UserBean.USER_TYPE_ADMINISTRATOR OrElse _
-               (Global.큕.퀭.퀔큈.Trim.ToUpper() = a.fn.퀘쿻() AndAlso Global.큕.퀭.쿾큯.UserLoginId = (Global.큕.퀭.퀔큈 + Global.큕.퀭.퀔큘)) OrElse _
-               (Global.큕.퀭.쿾큯.UserType = Constants.UserBean.USER_TYPE_NORMAL AndAlso Global.큕.퀭.쿾큯.HasSubUsers AndAlso Global.큕.퀭.쿾큯.UserBackOfficeId.Trim.ToUpper() = a.fn.퀫큺()) Then
+            If Global.큕.퀭.gobjSessionLoginDetails.UserType = Constants.UserBean.USER_TYPE_ADMINISTRATOR OrElse _
+               (Global.큕.퀭.퀔큈.Trim.ToUpper() = a.fn.퀘쿻() AndAlso Global.큕.퀭.gobjSessionLoginDetails.UserLoginId = (Global.큕.퀭.퀔큈 + Global.큕.퀭.퀔큘)) OrElse _
+               (Global.큕.퀭.gobjSessionLoginDetails.UserType = Constants.UserBean.USER_TYPE_NORMAL AndAlso Global.큕.퀭.gobjSessionLoginDetails.HasSubUsers AndAlso Global.큕.퀭.gobjSessionLoginDetails.UserBackOfficeId.Trim.ToUpper() = a.fn.퀫큺()) Then
                 ' For these users, the array that ListPayments reads is replaced by these four
                 ' code and text pairs.
                 ReDim mStrStatus(3, 1)
@@ -178,23 +178,23 @@ Partial Public Class frmListBankTransactions
             ' Catch and the rest of Load is skipped.
             Me.cmbTrnsStatus.SelectedIndex = 0
             Me.AcceptButton = Me.btnList
-            lvBankTrans.OwnerForm(Global.큕.퀭.퀚쿿)
+            lvBankTrans.OwnerForm(Global.큕.퀭.gobjMDIWindow)
             lvBankTrans.ScreenId = Constants.ScreenConstants.SCREEN_LIST_ORDER
             lvTrades.ScreenId = Constants.ScreenConstants.SCREEN_LIST_TRADES
 
             lvBankTrans.RetainListViewEvenAfterClosingForm = True
             lvTrades.RetainListViewEvenAfterClosingForm = True
-            uscSearch.LoginDetails = Global.큕.퀭.쿾큯
+            uscSearch.LoginDetails = Global.큕.퀭.gobjSessionLoginDetails
             Global.큕.퀭.큕(Me, pnlContent, a.fn.퀝큋(), 3, pnlSearchDock, dockmanger)
 
-            lvBankTrans.FetchNSaveToZALRORO = Global.큕.퀭.큕(Global.큕.퀭.쿾큯.UserId, Global.큕.퀭.쿾큯.UserBackOfficeId)
-            lvTrades.FetchNSaveToZALRORO = Global.큕.퀭.큕(Global.큕.퀭.쿾큯.UserId, Global.큕.퀭.쿾큯.UserBackOfficeId)
+            lvBankTrans.FetchNSaveToZALRORO = Global.큕.퀭.큕(Global.큕.퀭.gobjSessionLoginDetails.UserId, Global.큕.퀭.gobjSessionLoginDetails.UserBackOfficeId)
+            lvTrades.FetchNSaveToZALRORO = Global.큕.퀭.큕(Global.큕.퀭.gobjSessionLoginDetails.UserId, Global.큕.퀭.gobjSessionLoginDetails.UserBackOfficeId)
 
             퀡큯 = New Dictionary(Of String, RecordSplitter.RecordHelper)
             ' Removing before adding keeps a single subscription if Load runs again, so one resend
             ' request leads to one call.
-            RemoveHandler ResendTransEvent, AddressOf Global.큕.퀭.퀚쿿.ResendBankTrans
-            AddHandler ResendTransEvent, AddressOf Global.큕.퀭.퀚쿿.ResendBankTrans
+            RemoveHandler ResendTransEvent, AddressOf Global.큕.퀭.gobjMDIWindow.ResendBankTrans
+            AddHandler ResendTransEvent, AddressOf Global.큕.퀭.gobjMDIWindow.ResendBankTrans
             InitStatusBar()
 
             lobjAppSettingsReader = New System.Configuration.AppSettingsReader()
@@ -329,7 +329,7 @@ Partial Public Class frmListBankTransactions
 
                 ' The fetch branch runs when 큕 returns False for this user and account, or when
                 ' status code 5 is selected. Otherwise the refresh in the Else runs directly.
-                If (Global.큕.퀭.큕(Global.큕.퀭.쿾큯.UserId, lstrAccountNoAfterConcatePrefix) = False OrElse CDbl(mStrStatus(lintStatusIndex, 0)) = 5) Then
+                If (Global.큕.퀭.큕(Global.큕.퀭.gobjSessionLoginDetails.UserId, lstrAccountNoAfterConcatePrefix) = False OrElse CDbl(mStrStatus(lintStatusIndex, 0)) = 5) Then
 
                     If pobjRecordHelper Is Nothing Then
                         ' With status 5 and an order number given, nothing is fetched in this
@@ -391,7 +391,7 @@ Partial Public Class frmListBankTransactions
         lobjOCI.퀀 = 퀡퀗(2)
         lobjOCI.퀘 = 퀡퀗(3)
         lobjOCI.큃 = 퀡퀗(8)
-        lobjOCI.퀵 = CStr(Global.큕.퀭.쿾큯.UserId)
+        lobjOCI.퀵 = CStr(Global.큕.퀭.gobjSessionLoginDetails.UserId)
         lobjOCI.퀭 = 퀡퀗(14)
         lobjOCI.쿼 = 퀡퀗(15)
         lobjOCI.큨 = 퀡퀗(18)
@@ -420,7 +420,7 @@ Partial Public Class frmListBankTransactions
                     ' The reader is created once, on first use, so its connection handler is
                     ' attached only once.
                     If 퀡퀖 Is Nothing Then
-                        퀡퀖 = New LocalDb.ScreenSQL(Global.큕.퀭.쿾큯.UserId, Constants.ScreenConstants.SCREEN_LIST_ORDER, Global.큕.퀭.퀚퀚, Global.큕.퀭.퀚퀦)
+                        퀡퀖 = New LocalDb.ScreenSQL(Global.큕.퀭.gobjSessionLoginDetails.UserId, Constants.ScreenConstants.SCREEN_LIST_ORDER, Global.큕.퀭.퀚퀚, Global.큕.퀭.gobjUserSettingsSqlConn)
                         AddHandler 퀡퀖.GetDatabaseConnection, AddressOf Me.GetLocalDbReference
                         퀡퀖.NameLocationMap = 퀡퀱 'Note: At the time of initializing we need to sent NameLocationMap for both the cases. If Security has same Location , then ImportBook for Security can by pass
                     End If
@@ -516,7 +516,7 @@ Partial Public Class frmListBankTransactions
                 End If
                 If Global.큕.퀭.퀎퀍 OrElse Global.큕.퀭.퀎퀌 Then
                     If 퀡큋 Is Nothing Then
-                        퀡큋 = New LocalDb.ScreenSQL(Global.큕.퀭.쿾큯.UserId, Constants.ScreenConstants.SCREEN_LIST_TRADES, Global.큕.퀭.퀚퀚, Global.큕.퀭.퀚퀦)
+                        퀡큋 = New LocalDb.ScreenSQL(Global.큕.퀭.gobjSessionLoginDetails.UserId, Constants.ScreenConstants.SCREEN_LIST_TRADES, Global.큕.퀭.퀚퀚, Global.큕.퀭.gobjUserSettingsSqlConn)
                         AddHandler 퀡큋.GetDatabaseConnection, AddressOf OpenDefaultSettingsTable
                         퀡큋.NameLocationMap = 퀡퀄 'Note: At the time of initializing we need to sent NameLocationMap for both the cases. If Security has same Location , then ImportBook for Security can by pass
                     End If

@@ -284,7 +284,7 @@ Partial Public Class frmListNetPosition
 
 
         ''When an institutional dealer logs in,verify the position data to display only records of his authorized branch
-        If Global.큕.퀭.쿾큯.UserType = UserBean.USER_TYPE_ADMINISTRATOR OrElse
+        If Global.큕.퀭.gobjSessionLoginDetails.UserType = UserBean.USER_TYPE_ADMINISTRATOR OrElse
           (Global.큕.퀭.퀔퀓 = True AndAlso Global.큕.퀭.퀚큵 = False) Then
             Return 0
         End If
@@ -333,7 +333,7 @@ Partial Public Class frmListNetPosition
 
         ''When an institutional dealer logs in,verify the data to display only records of his authorized branch
 
-        If Global.큕.퀭.쿾큯.UserType = UserBean.USER_TYPE_ADMINISTRATOR OrElse _
+        If Global.큕.퀭.gobjSessionLoginDetails.UserType = UserBean.USER_TYPE_ADMINISTRATOR OrElse _
                   (Global.큕.퀭.퀔퀓 = True AndAlso Global.큕.퀭.퀚큵 = False) Then
             Return False
         End If
@@ -404,7 +404,7 @@ Partial Public Class frmListNetPosition
 
         ''When an institutional dealer logs in,verify the data to display only records of his authorized branch
 
-        If Global.큕.퀭.쿾큯.UserType = UserBean.USER_TYPE_ADMINISTRATOR OrElse _
+        If Global.큕.퀭.gobjSessionLoginDetails.UserType = UserBean.USER_TYPE_ADMINISTRATOR OrElse _
                   (Global.큕.퀭.퀔퀓 = True AndAlso Global.큕.퀭.퀚큵 = False) Then
             Return False
         End If
@@ -675,7 +675,7 @@ Partial Public Class frmListNetPosition
 
         ''When an institutional dealer logs in,verify the position data to display only records of his authorized branch
 
-        If Global.큕.퀭.쿾큯.UserType = UserBean.USER_TYPE_ADMINISTRATOR OrElse _
+        If Global.큕.퀭.gobjSessionLoginDetails.UserType = UserBean.USER_TYPE_ADMINISTRATOR OrElse _
                 (Global.큕.퀭.퀔퀓 = True AndAlso Global.큕.퀭.퀚큵 = False) Then
             Return False
         End If
@@ -877,7 +877,7 @@ Partial Public Class frmListNetPosition
 
                 ' CInt on a non-numeric market id or segment throws, and the update is dropped.
                 ' When no script is found, ISIN and settlement type keep their defaults.
-                Dim objScriptEquity As Utilities.IScript = Global.큕.퀭.쿾퀸.GetScript _
+                Dim objScriptEquity As Utilities.IScript = Global.큕.퀭.gobjSessionScript.GetScript _
                                                                  (CInt(nMarketId), _
                                                                    nToken, CInt(nMarketSegmentID))
 
@@ -912,7 +912,7 @@ Partial Public Class frmListNetPosition
 
                 ' For EGR, only ZALVITRO scripts supply an ISIN. Other exchanges get no settlement
                 ' type.
-                Dim objScriptFUT As Utilities.IScript = Global.큕.퀭.쿾퀸.GetScript(CInt(nMarketId), nToken, CInt(nMarketSegmentID))
+                Dim objScriptFUT As Utilities.IScript = Global.큕.퀭.gobjSessionScript.GetScript(CInt(nMarketId), nToken, CInt(nMarketSegmentID))
 
                 If objScriptFUT IsNot Nothing Then
                     If nMarketId = Constants.General.EX_ZALVITRO_VALUE Then

@@ -107,7 +107,7 @@ Partial Public Class frmMDI
     ''' </summary>
     Public Sub InitializeAfterLogin(ByVal pblnHasSubUsers As Boolean, ByVal pblnExchangeRights As Boolean, ByVal pblnDownloadScripMaster As Boolean)
         gobjUtilityLoginDetails = 큕.Globals.gobjLoginDetails
-        큕.퀭.쿾큯 = gobjUtilityLoginDetails : 큕.퀭.퀚쿿 = Me
+        큕.퀭.gobjSessionLoginDetails = gobjUtilityLoginDetails : 큕.퀭.gobjMDIWindow = Me
         gobjUtilityEMS = 큕.Globals.gobjEMS
         If Not pblnDownloadScripMaster Then ConnectToSQLLiteMasters()
         ' The local database's worker: its summary and the user's databases (FetchLatestMasters).

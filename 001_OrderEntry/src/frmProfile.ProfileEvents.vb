@@ -43,8 +43,8 @@ Partial Public Class frmProfile
         Me.ctlUserConfigurationDetails.GetParentForm = Me
         ' Only ctlUserConfigurationDetails also gets the server call and business layer. The others get parent, MDI flag and
         ' profile visibility.
-        Me.ctlUserConfigurationDetails.GetDataFromServer = Global.큕.퀭.퀎퀱
-        Me.ctlUserConfigurationDetails.BusinessLayer = Global.큕.퀭.퀚큙
+        Me.ctlUserConfigurationDetails.GetDataFromServer = Global.큕.퀭.gobjDataForStocks
+        Me.ctlUserConfigurationDetails.BusinessLayer = Global.큕.퀭.gobjSessionBusinessLogic
         Me.ctlUserConfigurationDetails.IsMdiChild = True
         Me.ctlUserConfigurationDetails.ProfileVisible = Global.큕.퀭.퀚퀛
     End Sub

@@ -614,12 +614,12 @@ Partial Public Class frmUserSettings
 
 
     ''' <summary>
-    ''' This rebuilds 퀫퀺 from EMS.MARKETS, filtered by the exchange in 퀫큮. When 퀚큙 or EMS is
+    ''' This rebuilds 퀫퀺 from EMS.MARKETS, filtered by the exchange in 퀫큮. When gobjSessionBusinessLogic or EMS is
     ''' Nothing, nothing is cleared and the old items stay.
     ''' </summary>
     Private Sub 퀘퀽()
-        If 퀭.퀚큙 IsNot Nothing AndAlso 퀭.퀚큙.EMS IsNot Nothing Then
-            Dim MarketsForSegmentArray() As String = 퀭.퀚큙.EMS.MARKETS
+        If 퀭.gobjSessionBusinessLogic IsNot Nothing AndAlso 퀭.gobjSessionBusinessLogic.EMS IsNot Nothing Then
+            Dim MarketsForSegmentArray() As String = 퀭.gobjSessionBusinessLogic.EMS.MARKETS
             Me.퀫퀺.Items.Clear()
             Dim i As Integer
             Dim str As String

@@ -94,7 +94,7 @@ Partial Public Class BuySellFuturesControl
             ' Board-lot rounding below applies only to DGCX, NSE, ZALVITRO, USE or MCX orders in the
             ' currency or commodities markets; every other case, and MCX commodities, rounds to a
             ' lot of 1.
-            If (Not (큟퀙.EMS.GetExchangeId(큕.Text) <> Constants.General.EX_MCX_VALUE AndAlso 큟퀙.EMS.GetExchangeId(큕.Text) <> Constants.General.EX_DGCX_VALUE AndAlso 큟퀙.EMS.GetExchangeId(큕.Text) <> Constants.General.EX_NSE_VALUE AndAlso 큟퀙.EMS.GetExchangeId(큕.Text) <> Constants.General.EX_ZALVITRO_VALUE AndAlso 큟퀙.EMS.GetExchangeId(큕.Text) <> Global.큕.퀭.쿾큇.GetExchangeId(Constants.General.EX_USE) OrElse (큟퀙.EMS.GetMarketId(큟큙.Market) <> Constants.General.MKT_CURRENCY_VALUE AndAlso 큟퀙.EMS.GetMarketId(큟큙.Market) <> Constants.General.MKT_COMMODITIES_VALUE)) OrElse (큟퀙.EMS.GetExchangeId(큕.Text) = Constants.General.EX_MCX_VALUE AndAlso 큟퀙.EMS.GetMarketId(큟큙.Market) = Constants.General.MKT_COMMODITIES_VALUE)) Then
+            If (Not (큟퀙.EMS.GetExchangeId(큕.Text) <> Constants.General.EX_MCX_VALUE AndAlso 큟퀙.EMS.GetExchangeId(큕.Text) <> Constants.General.EX_DGCX_VALUE AndAlso 큟퀙.EMS.GetExchangeId(큕.Text) <> Constants.General.EX_NSE_VALUE AndAlso 큟퀙.EMS.GetExchangeId(큕.Text) <> Constants.General.EX_ZALVITRO_VALUE AndAlso 큟퀙.EMS.GetExchangeId(큕.Text) <> Global.큕.퀭.gobjSessionEMS.GetExchangeId(Constants.General.EX_USE) OrElse (큟퀙.EMS.GetMarketId(큟큙.Market) <> Constants.General.MKT_CURRENCY_VALUE AndAlso 큟퀙.EMS.GetMarketId(큟큙.Market) <> Constants.General.MKT_COMMODITIES_VALUE)) OrElse (큟퀙.EMS.GetExchangeId(큕.Text) = Constants.General.EX_MCX_VALUE AndAlso 큟퀙.EMS.GetMarketId(큟큙.Market) = Constants.General.MKT_COMMODITIES_VALUE)) Then
                 intBoardLot = 1
             End If
 

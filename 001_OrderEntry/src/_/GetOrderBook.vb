@@ -281,7 +281,7 @@ Namespace 큕
                 큋퀤.Append(fn.큄())
                 큋퀤.Append(Field20)
                 큋퀤.Append(fn.큄())
-                큋퀤.Append(쿾큯.LoginKeyValue)
+                큋퀤.Append(gobjSessionLoginDetails.LoginKeyValue)
                 ' Returns the whole buffer, including anything appended to it before this call.
                 Return 큋퀤.ToString()
             End Function

@@ -37,11 +37,11 @@ Partial Module 퀭
     Public Sub 퀘(ByVal e As Object, ByVal m As StateChangeEventArgs)
         Try
             If 퀿큹 Then Exit Sub
-            If 퀚퀎 Is Nothing Then
-                Utilities.LocalDbUtilitySQL.OpenDatabase(퀚퀎, a.fn.큃퀏(), a.fn.퀈())
+            If gobjGlobalSettingsSqlConn Is Nothing Then
+                Utilities.LocalDbUtilitySQL.OpenDatabase(gobjGlobalSettingsSqlConn, a.fn.큃퀏(), a.fn.퀈())
             Else
-                If 퀚퀎.State = ConnectionState.Closed Then
-                    퀚퀎.Open()
+                If gobjGlobalSettingsSqlConn.State = ConnectionState.Closed Then
+                    gobjGlobalSettingsSqlConn.Open()
                 End If
             End If
 
@@ -58,7 +58,7 @@ Partial Module 퀭
             If 퀚퀍 Is Nothing Then
                 ' 퀈, 퀀, 큓, 퀂, 클 and 큞 each keep their own connection object to the same per-user
                 ' DATABASE_TRANSACTION file.
-                Utilities.LocalDbUtilitySQL.OpenUserSpecificDatabase(퀚퀍, 쿾큯.UserId, Constants.General.DATABASE_TRANSACTION, Application.StartupPath, a.fn.퀈())
+                Utilities.LocalDbUtilitySQL.OpenUserSpecificDatabase(퀚퀍, gobjSessionLoginDetails.UserId, Constants.General.DATABASE_TRANSACTION, Application.StartupPath, a.fn.퀈())
             Else
                 If 퀚퀍.State = ConnectionState.Closed Then
                     퀚퀍.Open()
@@ -75,7 +75,7 @@ Partial Module 퀭
         Try
             If 퀿큹 Then Exit Sub
             If 퀚퀓 Is Nothing Then
-                Utilities.LocalDbUtilitySQL.OpenUserSpecificDatabase(퀚퀓, 쿾큯.UserId, Constants.General.DATABASE_TRANSACTION, Application.StartupPath, a.fn.퀈())
+                Utilities.LocalDbUtilitySQL.OpenUserSpecificDatabase(퀚퀓, gobjSessionLoginDetails.UserId, Constants.General.DATABASE_TRANSACTION, Application.StartupPath, a.fn.퀈())
             Else
                 If 퀚퀓.State = ConnectionState.Closed Then
                     퀚퀓.Open()
@@ -91,7 +91,7 @@ Partial Module 퀭
         Try
             If 퀿큹 Then Exit Sub
             If 퀚퀆 Is Nothing Then
-                Utilities.LocalDbUtilitySQL.OpenUserSpecificDatabase(퀚퀆, 쿾큯.UserId, Constants.General.DATABASE_TRANSACTION, Application.StartupPath, a.fn.퀈())
+                Utilities.LocalDbUtilitySQL.OpenUserSpecificDatabase(퀚퀆, gobjSessionLoginDetails.UserId, Constants.General.DATABASE_TRANSACTION, Application.StartupPath, a.fn.퀈())
             Else
                 If 퀚퀆.State = ConnectionState.Closed Then
                     퀚퀆.Open()
@@ -106,7 +106,7 @@ Partial Module 퀭
         Try
             If 퀿큹 Then Exit Sub
             If 퀚큠 Is Nothing Then
-                Utilities.LocalDbUtilitySQL.OpenUserSpecificDatabase(퀚큠, 쿾큯.UserId, Constants.General.DATABASE_TRANSACTION, Application.StartupPath, a.fn.퀈())
+                Utilities.LocalDbUtilitySQL.OpenUserSpecificDatabase(퀚큠, gobjSessionLoginDetails.UserId, Constants.General.DATABASE_TRANSACTION, Application.StartupPath, a.fn.퀈())
             Else
                 If 퀚큠.State = ConnectionState.Closed Then
                     퀚큠.Open()
@@ -121,7 +121,7 @@ Partial Module 퀭
         Try
             If 퀿큹 Then Exit Sub
             If 퀚쿾 Is Nothing Then
-                Utilities.LocalDbUtilitySQL.OpenUserSpecificDatabase(퀚쿾, 쿾큯.UserId, Constants.General.DATABASE_TRANSACTION, Application.StartupPath, a.fn.퀈())
+                Utilities.LocalDbUtilitySQL.OpenUserSpecificDatabase(퀚쿾, gobjSessionLoginDetails.UserId, Constants.General.DATABASE_TRANSACTION, Application.StartupPath, a.fn.퀈())
             Else
                 If 퀚쿾.State = ConnectionState.Closed Then
                     퀚쿾.Open()
@@ -136,7 +136,7 @@ Partial Module 퀭
         Try
             If 퀿큹 Then Exit Sub
             If 퀚퀌 Is Nothing Then
-                Utilities.LocalDbUtilitySQL.OpenUserSpecificDatabase(퀚퀌, 쿾큯.UserId, Constants.General.DATABASE_TRANSACTION, Application.StartupPath, a.fn.퀈())
+                Utilities.LocalDbUtilitySQL.OpenUserSpecificDatabase(퀚퀌, gobjSessionLoginDetails.UserId, Constants.General.DATABASE_TRANSACTION, Application.StartupPath, a.fn.퀈())
 
             Else
                 If 퀚퀌.State = ConnectionState.Closed Then
@@ -152,13 +152,13 @@ Partial Module 퀭
     Public Sub 큣(ByVal e As Object, ByVal m As StateChangeEventArgs)
         Try
             If 퀿큹 Then Exit Sub
-            If 퀚퀦 Is Nothing Then
+            If gobjUserSettingsSqlConn Is Nothing Then
                 ' Unlike the transaction handlers, this passes False instead of
                 ' Application.StartupPath.
-                Utilities.LocalDbUtilitySQL.OpenUserSpecificDatabase(퀚퀦, 쿾큯.UserId, Constants.General.DATABASE_USER_SCREEN_FIELDS, False, a.fn.퀈())
+                Utilities.LocalDbUtilitySQL.OpenUserSpecificDatabase(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, Constants.General.DATABASE_USER_SCREEN_FIELDS, False, a.fn.퀈())
             Else
-                If 퀚퀦.State = ConnectionState.Closed Then
-                    퀚퀦.Open()
+                If gobjUserSettingsSqlConn.State = ConnectionState.Closed Then
+                    gobjUserSettingsSqlConn.Open()
                 End If
 
             End If
@@ -185,21 +185,21 @@ Partial Module 퀭
     ''' </summary>
     Public Sub 큓()
         Dim i As Integer
-        For i = 0 To 쿾큇.ValidExhangeIDs.Length - 1
-            If 쿾큇.ValidExhangeIDs(i) = Constants.General.EX_ZALVITRO_VALUE Then
-                Constants.General.EX_ZALVITRO = 쿾큇.EXCHANGES(i)
-            ElseIf 쿾큇.ValidExhangeIDs(i) = Constants.General.EX_NSE_VALUE Then
-                Constants.General.EX_NSE = 쿾큇.EXCHANGES(i)
-            ElseIf 쿾큇.ValidExhangeIDs(i) = Constants.General.EX_MCX_VALUE Then
-                Constants.General.EX_MCX = 쿾큇.EXCHANGES(i)
-            ElseIf 쿾큇.ValidExhangeIDs(i) = Constants.General.EX_NCDEX_VALUE Then
-                Constants.General.EX_NCDEX = 쿾큇.EXCHANGES(i)
-            ElseIf 쿾큇.ValidExhangeIDs(i) = Constants.General.EX_NMCE_VALUE Then
-                Constants.General.EX_NMCE = 쿾큇.EXCHANGES(i)
-            ElseIf 쿾큇.ValidExhangeIDs(i) = Constants.General.EX_USE_VALUE Then
-                Constants.General.EX_USE = 쿾큇.EXCHANGES(i)
-            ElseIf 쿾큇.ValidExhangeIDs(i) = Constants.General.EX_DGCX_VALUE Then
-                Constants.General.EX_DGCX = 쿾큇.EXCHANGES(i)
+        For i = 0 To gobjSessionEMS.ValidExhangeIDs.Length - 1
+            If gobjSessionEMS.ValidExhangeIDs(i) = Constants.General.EX_ZALVITRO_VALUE Then
+                Constants.General.EX_ZALVITRO = gobjSessionEMS.EXCHANGES(i)
+            ElseIf gobjSessionEMS.ValidExhangeIDs(i) = Constants.General.EX_NSE_VALUE Then
+                Constants.General.EX_NSE = gobjSessionEMS.EXCHANGES(i)
+            ElseIf gobjSessionEMS.ValidExhangeIDs(i) = Constants.General.EX_MCX_VALUE Then
+                Constants.General.EX_MCX = gobjSessionEMS.EXCHANGES(i)
+            ElseIf gobjSessionEMS.ValidExhangeIDs(i) = Constants.General.EX_NCDEX_VALUE Then
+                Constants.General.EX_NCDEX = gobjSessionEMS.EXCHANGES(i)
+            ElseIf gobjSessionEMS.ValidExhangeIDs(i) = Constants.General.EX_NMCE_VALUE Then
+                Constants.General.EX_NMCE = gobjSessionEMS.EXCHANGES(i)
+            ElseIf gobjSessionEMS.ValidExhangeIDs(i) = Constants.General.EX_USE_VALUE Then
+                Constants.General.EX_USE = gobjSessionEMS.EXCHANGES(i)
+            ElseIf gobjSessionEMS.ValidExhangeIDs(i) = Constants.General.EX_DGCX_VALUE Then
+                Constants.General.EX_DGCX = gobjSessionEMS.EXCHANGES(i)
 
             End If
         Next
@@ -269,14 +269,14 @@ Partial Module 퀭
         Dim CS As New ConnSettings
         Try
             CS.ReadSettings(쿾퀥)
-            쿾퀄 = Utilities.UtilitiesHelper.UtilityConnParameters.GetInstance
-            쿾퀄.SERVER = CS.Server
+            gobjSessionConnParameters = Utilities.UtilitiesHelper.UtilityConnParameters.GetInstance
+            gobjSessionConnParameters.SERVER = CS.Server
 
-            쿾퀄.PROXYSERVER = CS.ProxyServer
-            쿾퀄.PROXYPORT = CS.ProxyPort
-            쿾퀄.PROXYSOCKSPORT = CS.ProxySocksPort
-            쿾퀄.PROXYUSER = CS.ProxyUser
-            쿾퀄.PROXYPASSWORD = CS.ProxyPassword
+            gobjSessionConnParameters.PROXYSERVER = CS.ProxyServer
+            gobjSessionConnParameters.PROXYPORT = CS.ProxyPort
+            gobjSessionConnParameters.PROXYSOCKSPORT = CS.ProxySocksPort
+            gobjSessionConnParameters.PROXYUSER = CS.ProxyUser
+            gobjSessionConnParameters.PROXYPASSWORD = CS.ProxyPassword
 
             퀎큟 = CS.VSATUser
 
@@ -299,15 +299,15 @@ Partial Module 퀭
 
             쿾퀞 = CS.CombinedMBP
             쿾쿿 = CS.CombinedMBP
-            퀎퀱 = GetNewDataForStocksObject()
-            ' 퀔큖 is copied to both DataForStocks and 쿾퀄 so all request paths agree on the secure
+            gobjDataForStocks = GetNewDataForStocksObject()
+            ' 퀔큖 is copied to both DataForStocks and gobjSessionConnParameters so all request paths agree on the secure
             ' setting.
             If 퀔큖 = True Then
                 DataForStocks.GetDataForStocks.Use_SecureConnection = True
-                쿾퀄.UserSecureHTTP = True
+                gobjSessionConnParameters.UserSecureHTTP = True
             Else
                 DataForStocks.GetDataForStocks.Use_SecureConnection = False
-                쿾퀄.UserSecureHTTP = False
+                gobjSessionConnParameters.UserSecureHTTP = False
             End If
 
             퀔큋 = CS.Multicast
@@ -327,8 +327,8 @@ Partial Module 퀭
         Dim sRetMsg As String
         sRetMsg = a.fn.퀈()
         쿼()
-        If 쿾퀄 IsNot Nothing Then
-            If 쿾퀄.SERVER Is Nothing OrElse 쿾퀄.SERVER.Trim.Length = 0 Then
+        If gobjSessionConnParameters IsNot Nothing Then
+            If gobjSessionConnParameters.SERVER Is Nothing OrElse gobjSessionConnParameters.SERVER.Trim.Length = 0 Then
                 sRetMsg = a.fn.큪퀨()
                 Return sRetMsg
             End If
@@ -408,12 +408,12 @@ Partial Module 퀭
         HttpHelper.TimeOut = 퀎큢
         HttpHelper.IsExpect100Continue = 퀎퀖
 
-        If 쿾퀄.PROXYSERVER IsNot Nothing Then
-            HttpHelper.ProxyServer = 쿾퀄.PROXYSERVER
-            HttpHelper.ProxyPort = 쿾퀄.PROXYPORT
-            If 쿾퀄.PROXYUSER IsNot Nothing Then
-                HttpHelper.ProxyUserId = 쿾퀄.PROXYUSER
-                HttpHelper.ProxyUserPassword = 쿾퀄.PROXYPASSWORD
+        If gobjSessionConnParameters.PROXYSERVER IsNot Nothing Then
+            HttpHelper.ProxyServer = gobjSessionConnParameters.PROXYSERVER
+            HttpHelper.ProxyPort = gobjSessionConnParameters.PROXYPORT
+            If gobjSessionConnParameters.PROXYUSER IsNot Nothing Then
+                HttpHelper.ProxyUserId = gobjSessionConnParameters.PROXYUSER
+                HttpHelper.ProxyUserPassword = gobjSessionConnParameters.PROXYPASSWORD
             End If
         End If
         If 퀔큖 = True Then
@@ -421,16 +421,16 @@ Partial Module 퀭
         Else
             HttpHelper.Protocol = a.fn.큓큵()
         End If
-        HttpHelper.Server = 쿾퀄.SERVER
+        HttpHelper.Server = gobjSessionConnParameters.SERVER
         HttpHelper.Servlet = URL
         HttpHelper.CompressData = 퀎큋
-        ParamsArr(ParamsArr.Length - 1) = 쿾퀄.ThickClientParameter
-        ValuesArr(ValuesArr.Length - 1) = 쿾퀄.ThickClientValue
-        ParamsArr(ParamsArr.Length - 2) = 쿾퀄.LoginKeyName
-        If 쿾퀄.LoginKeyValue Is Nothing Then
+        ParamsArr(ParamsArr.Length - 1) = gobjSessionConnParameters.ThickClientParameter
+        ValuesArr(ValuesArr.Length - 1) = gobjSessionConnParameters.ThickClientValue
+        ParamsArr(ParamsArr.Length - 2) = gobjSessionConnParameters.LoginKeyName
+        If gobjSessionConnParameters.LoginKeyValue Is Nothing Then
             ValuesArr(ValuesArr.Length - 2) = a.fn.퀈()
         Else
-            ValuesArr(ValuesArr.Length - 2) = 쿾퀄.LoginKeyValue
+            ValuesArr(ValuesArr.Length - 2) = gobjSessionConnParameters.LoginKeyValue
         End If
         HttpHelper.setValues(ParamsArr, ValuesArr)
         Try
@@ -459,12 +459,12 @@ Partial Module 퀭
         HttpHelper.TimeOut = 퀎큢
         HttpHelper.IsExpect100Continue = 퀎퀖
 
-        If 쿾퀄.PROXYSERVER IsNot Nothing Then
-            HttpHelper.ProxyServer = 쿾퀄.PROXYSERVER
-            HttpHelper.ProxyPort = 쿾퀄.PROXYPORT
-            If 쿾퀄.PROXYUSER IsNot Nothing Then
-                HttpHelper.ProxyUserId = 쿾퀄.PROXYUSER
-                HttpHelper.ProxyUserPassword = 쿾퀄.PROXYPASSWORD
+        If gobjSessionConnParameters.PROXYSERVER IsNot Nothing Then
+            HttpHelper.ProxyServer = gobjSessionConnParameters.PROXYSERVER
+            HttpHelper.ProxyPort = gobjSessionConnParameters.PROXYPORT
+            If gobjSessionConnParameters.PROXYUSER IsNot Nothing Then
+                HttpHelper.ProxyUserId = gobjSessionConnParameters.PROXYUSER
+                HttpHelper.ProxyUserPassword = gobjSessionConnParameters.PROXYPASSWORD
             End If
         End If
         ' The protocol depends only on IsServletInSecureList(URL) and 퀔큖. The secure argument is overwritten here, so
@@ -475,18 +475,18 @@ Partial Module 퀭
         Else
             HttpHelper.Protocol = a.fn.큓큵()
         End If
-        HttpHelper.Server = 쿾퀄.SERVER
+        HttpHelper.Server = gobjSessionConnParameters.SERVER
         HttpHelper.Servlet = URL
         HttpHelper.CompressData = 퀎큋
         HttpHelper.OrderNumberForCancel = sOrderNumber
         HttpHelper.isOrderBook = isOrderBook
-        ParamsArr(ParamsArr.Length - 1) = 쿾퀄.ThickClientParameter
-        ValuesArr(ValuesArr.Length - 1) = 쿾퀄.ThickClientValue
-        ParamsArr(ParamsArr.Length - 2) = 쿾퀄.LoginKeyName
-        If 쿾퀄.LoginKeyValue Is Nothing Then
+        ParamsArr(ParamsArr.Length - 1) = gobjSessionConnParameters.ThickClientParameter
+        ValuesArr(ValuesArr.Length - 1) = gobjSessionConnParameters.ThickClientValue
+        ParamsArr(ParamsArr.Length - 2) = gobjSessionConnParameters.LoginKeyName
+        If gobjSessionConnParameters.LoginKeyValue Is Nothing Then
             ValuesArr(ValuesArr.Length - 2) = a.fn.퀈()
         Else
-            ValuesArr(ValuesArr.Length - 2) = 쿾퀄.LoginKeyValue
+            ValuesArr(ValuesArr.Length - 2) = gobjSessionConnParameters.LoginKeyValue
         End If
         HttpHelper.setValues(ParamsArr, ValuesArr)
 
@@ -522,7 +522,7 @@ Partial Module 퀭
 
     ''' <summary>
     ''' This is the same as the 큕 overload with a callback, except that the host is 퀿퀎 joined with
-    ''' a.fn.큪큗() instead of 쿾퀄.SERVER. It also leaves IsExpect100Continue at the helper's default.
+    ''' a.fn.큪큗() instead of gobjSessionConnParameters.SERVER. It also leaves IsExpect100Continue at the helper's default.
     ''' </summary>
     Public Function 퀫(ByVal URL As String, ByVal ParamsArr() As String, ByVal ValuesArr() As String, Optional ByVal secure As Boolean = False, Optional ByVal Callback As [Delegate] = Nothing, Optional ByVal isOrderBook As Boolean = False, Optional ByVal sOrderNumber As String = "") As String
 
@@ -535,12 +535,12 @@ Partial Module 퀭
         HttpHelper.Method = a.fn.퀟큟()
         HttpHelper.TimeOut = 퀎큢
 
-        If 쿾퀄.PROXYSERVER IsNot Nothing Then
-            HttpHelper.ProxyServer = 쿾퀄.PROXYSERVER
-            HttpHelper.ProxyPort = 쿾퀄.PROXYPORT
-            If 쿾퀄.PROXYUSER IsNot Nothing Then
-                HttpHelper.ProxyUserId = 쿾퀄.PROXYUSER
-                HttpHelper.ProxyUserPassword = 쿾퀄.PROXYPASSWORD
+        If gobjSessionConnParameters.PROXYSERVER IsNot Nothing Then
+            HttpHelper.ProxyServer = gobjSessionConnParameters.PROXYSERVER
+            HttpHelper.ProxyPort = gobjSessionConnParameters.PROXYPORT
+            If gobjSessionConnParameters.PROXYUSER IsNot Nothing Then
+                HttpHelper.ProxyUserId = gobjSessionConnParameters.PROXYUSER
+                HttpHelper.ProxyUserPassword = gobjSessionConnParameters.PROXYPASSWORD
             End If
         End If
         secure = IsServletInSecureList(URL)
@@ -554,13 +554,13 @@ Partial Module 퀭
         HttpHelper.CompressData = 퀎큋
         HttpHelper.OrderNumberForCancel = sOrderNumber
         HttpHelper.isOrderBook = isOrderBook
-        ParamsArr(ParamsArr.Length - 1) = 쿾퀄.ThickClientParameter
-        ValuesArr(ValuesArr.Length - 1) = 쿾퀄.ThickClientValue
-        ParamsArr(ParamsArr.Length - 2) = 쿾퀄.LoginKeyName
-        If 쿾퀄.LoginKeyValue Is Nothing Then
+        ParamsArr(ParamsArr.Length - 1) = gobjSessionConnParameters.ThickClientParameter
+        ValuesArr(ValuesArr.Length - 1) = gobjSessionConnParameters.ThickClientValue
+        ParamsArr(ParamsArr.Length - 2) = gobjSessionConnParameters.LoginKeyName
+        If gobjSessionConnParameters.LoginKeyValue Is Nothing Then
             ValuesArr(ValuesArr.Length - 2) = a.fn.퀈()
         Else
-            ValuesArr(ValuesArr.Length - 2) = 쿾퀄.LoginKeyValue
+            ValuesArr(ValuesArr.Length - 2) = gobjSessionConnParameters.LoginKeyValue
         End If
         HttpHelper.setValues(ParamsArr, ValuesArr)
 
@@ -589,48 +589,48 @@ Partial Module 퀭
     End Function
 
     ''' <summary>
-    ''' This overload uses the module field 퀎퀻 instead of a local helper, so overlapping calls share
+    ''' This overload uses the module field gobjSessionHTTPHelper instead of a local helper, so overlapping calls share
     ''' one request object. Hashtable.Add throws if the table already holds the thick-client or
     ''' login key. Passing the same table twice therefore fails before the Try.
     ''' </summary>
     Public Function 큕(ByVal URL As String, ByVal ParamsArr As Hashtable, Optional ByVal secure As Boolean = False) As String
         Dim ValueArr(1) As String
         Dim ValuesStr(1) As String
-        퀎퀻 = New HTTPRequestHelper.HTTPHelper
-        퀎퀻.Method = a.fn.퀟큟()
-        퀎퀻.TimeOut = 퀎큢
-        퀎퀻.IsExpect100Continue = 퀎퀖
-        If 쿾퀄.PROXYSERVER IsNot Nothing Then
-            퀎퀻.ProxyServer = 쿾퀄.PROXYSERVER
-            퀎퀻.ProxyPort = 쿾퀄.PROXYPORT
+        gobjSessionHTTPHelper = New HTTPRequestHelper.HTTPHelper
+        gobjSessionHTTPHelper.Method = a.fn.퀟큟()
+        gobjSessionHTTPHelper.TimeOut = 퀎큢
+        gobjSessionHTTPHelper.IsExpect100Continue = 퀎퀖
+        If gobjSessionConnParameters.PROXYSERVER IsNot Nothing Then
+            gobjSessionHTTPHelper.ProxyServer = gobjSessionConnParameters.PROXYSERVER
+            gobjSessionHTTPHelper.ProxyPort = gobjSessionConnParameters.PROXYPORT
         End If
         ' Proxy credentials are applied even when no proxy server is set, and are skipped when the
         ' user equals a.fn.퀈(). The array overloads check only the server and Nothing.
-        If 쿾퀄.PROXYUSER IsNot Nothing AndAlso 쿾퀄.PROXYUSER <> a.fn.퀈() Then
-            퀎퀻.ProxyUserId = 쿾퀄.PROXYUSER
-            퀎퀻.ProxyUserPassword = 쿾퀄.PROXYPASSWORD
+        If gobjSessionConnParameters.PROXYUSER IsNot Nothing AndAlso gobjSessionConnParameters.PROXYUSER <> a.fn.퀈() Then
+            gobjSessionHTTPHelper.ProxyUserId = gobjSessionConnParameters.PROXYUSER
+            gobjSessionHTTPHelper.ProxyUserPassword = gobjSessionConnParameters.PROXYPASSWORD
         End If
         secure = IsServletInSecureList(URL)
         If secure OrElse 퀔큖 = True Then
-            퀎퀻.Protocol = a.fn.큓큣()
+            gobjSessionHTTPHelper.Protocol = a.fn.큓큣()
         Else
-            퀎퀻.Protocol = a.fn.큓큵()
+            gobjSessionHTTPHelper.Protocol = a.fn.큓큵()
         End If
-        퀎퀻.Server = 쿾퀄.SERVER
-        퀎퀻.Servlet = URL
-        ValuesStr(0) = 쿾퀄.ThickClientValue
-        ParamsArr.Add(쿾퀄.ThickClientParameter, ValuesStr)
+        gobjSessionHTTPHelper.Server = gobjSessionConnParameters.SERVER
+        gobjSessionHTTPHelper.Servlet = URL
+        ValuesStr(0) = gobjSessionConnParameters.ThickClientValue
+        ParamsArr.Add(gobjSessionConnParameters.ThickClientParameter, ValuesStr)
 
-        If 쿾퀄.LoginKeyValue Is Nothing Then
+        If gobjSessionConnParameters.LoginKeyValue Is Nothing Then
             ValueArr(0) = a.fn.퀈()
         Else
-            ValueArr(0) = 쿾퀄.LoginKeyValue
+            ValueArr(0) = gobjSessionConnParameters.LoginKeyValue
         End If
-        퀎퀻.CompressData = 퀎큋
-        ParamsArr.Add(쿾퀄.LoginKeyName, ValueArr)
-        퀎퀻.setValues(ParamsArr)
+        gobjSessionHTTPHelper.CompressData = 퀎큋
+        ParamsArr.Add(gobjSessionConnParameters.LoginKeyName, ValueArr)
+        gobjSessionHTTPHelper.setValues(ParamsArr)
         Try
-            Return 퀎퀻.send
+            Return gobjSessionHTTPHelper.send
         Catch ex As Exception
             If UCase(ex.Message).IndexOf(a.fn.큪퀇()) > -1 Then
                 Return a.fn.큪퀋()
@@ -655,12 +655,12 @@ Partial Module 퀭
         HttpHelper.Method = a.fn.퀟큟()
         HttpHelper.TimeOut = 퀎큢
         HttpHelper.IsExpect100Continue = 퀎퀖
-        If 쿾퀄.PROXYSERVER IsNot Nothing Then
-            HttpHelper.ProxyServer = 쿾퀄.PROXYSERVER
-            HttpHelper.ProxyPort = 쿾퀄.PROXYPORT
-            If 쿾퀄.PROXYUSER IsNot Nothing Then
-                HttpHelper.ProxyUserId = 쿾퀄.PROXYUSER
-                HttpHelper.ProxyUserPassword = 쿾퀄.PROXYPASSWORD
+        If gobjSessionConnParameters.PROXYSERVER IsNot Nothing Then
+            HttpHelper.ProxyServer = gobjSessionConnParameters.PROXYSERVER
+            HttpHelper.ProxyPort = gobjSessionConnParameters.PROXYPORT
+            If gobjSessionConnParameters.PROXYUSER IsNot Nothing Then
+                HttpHelper.ProxyUserId = gobjSessionConnParameters.PROXYUSER
+                HttpHelper.ProxyUserPassword = gobjSessionConnParameters.PROXYPASSWORD
             End If
         End If
         secure = IsServletInSecureList(URL)
@@ -669,17 +669,17 @@ Partial Module 퀭
         Else
             HttpHelper.Protocol = a.fn.큓큵()
         End If
-        HttpHelper.Server = 쿾퀄.SERVER
+        HttpHelper.Server = gobjSessionConnParameters.SERVER
         HttpHelper.Servlet = URL
         HttpHelper.CompressData = 퀎큋
 
-        ParamsArr(ParamsArr.Length - 1) = 쿾퀄.ThickClientParameter
-        ValuesArr(ValuesArr.Length - 1) = 쿾퀄.ThickClientValue
-        ParamsArr(ParamsArr.Length - 2) = 쿾퀄.LoginKeyName
-        If 쿾퀄.LoginKeyValue Is Nothing Then
+        ParamsArr(ParamsArr.Length - 1) = gobjSessionConnParameters.ThickClientParameter
+        ValuesArr(ValuesArr.Length - 1) = gobjSessionConnParameters.ThickClientValue
+        ParamsArr(ParamsArr.Length - 2) = gobjSessionConnParameters.LoginKeyName
+        If gobjSessionConnParameters.LoginKeyValue Is Nothing Then
             ValuesArr(ValuesArr.Length - 2) = a.fn.퀈()
         Else
-            ValuesArr(ValuesArr.Length - 2) = 쿾퀄.LoginKeyValue
+            ValuesArr(ValuesArr.Length - 2) = gobjSessionConnParameters.LoginKeyValue
         End If
         HttpHelper.setValues(ParamsArr, ValuesArr)
 
@@ -716,10 +716,10 @@ Partial Module 퀭
             ValuesArrayList.Add(a.fn.큈())
             ParamsArrayList.Add(a.fn.큞큉())
             ValuesArrayList.Add(href)
-            ParamsArrayList.Add(쿾퀄.LoginKeyName)
-            ValuesArrayList.Add(쿾퀄.LoginKeyValue)
-            ParamsArrayList.Add(쿾퀄.ThickClientParameter)
-            ValuesArrayList.Add(쿾퀄.ThickClientValue)
+            ParamsArrayList.Add(gobjSessionConnParameters.LoginKeyName)
+            ValuesArrayList.Add(gobjSessionConnParameters.LoginKeyValue)
+            ParamsArrayList.Add(gobjSessionConnParameters.ThickClientParameter)
+            ValuesArrayList.Add(gobjSessionConnParameters.ThickClientValue)
             Lo_DataForStocks.GetDataFromServer(Constants.BroadcastMessageBean.URL_BROADCAST_SERVLET, ParamsArrayList.ToArray(GetType(String)), ValuesArrayList.ToArray(GetType(String)), False, Nothing)
         End If
     End Sub

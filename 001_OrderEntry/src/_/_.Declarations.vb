@@ -7,9 +7,9 @@ Namespace 큕
 Partial Module 퀭
 #Region "DECLARATIONS"
 
-    Public 쿾큯 As Utilities.UtilitiesHelper.UtilityLoginDetails
-    Public 퀔퀡 As frmFloatingOrder
-    Public 퀔큹 As frmFastOrderEntryPanel
+    Public gobjSessionLoginDetails As Utilities.UtilitiesHelper.UtilityLoginDetails
+    Public gobjFloatingOrderForm As frmFloatingOrder
+    Public gobjFastOrderEntryPanel As frmFastOrderEntryPanel
     Public 퀔큋 As Boolean
 
     Public 퀿퀹 As String
@@ -22,7 +22,7 @@ Partial Module 퀭
 
     Public 쿾퀳 As String
     Public gblnFocusMWfrmBksSetting As Boolean
-    Public 퀚쿽 As List(Of frmMultiLegMW)
+    Public gobjMultiLegMWForms As List(Of frmMultiLegMW)
     Public 퀚퀞 As Short
     #End Region
     Public 퀎퀀 As List(Of cmpForm)
@@ -64,32 +64,32 @@ Partial Module 퀭
                 End If
             Next
             ' Falls back to the owned forms. For the first owned form that passes the filters but
-            ' is not in 퀎퀀, the fast order panel 퀔큹 takes priority over 퀔퀡.
+            ' is not in 퀎퀀, the fast order panel gobjFastOrderEntryPanel takes priority over gobjFloatingOrderForm.
             If bFound = False Then
                 Dim i As Short
                 ' With no owned forms iLast is -1 and the loop does not run.
-                Dim iLast As Short = CShort(퀚쿿.OwnedForms.Length - 1)
+                Dim iLast As Short = CShort(gobjMDIWindow.OwnedForms.Length - 1)
                 For i = 0 To iLast
-                    If 퀚쿿.OwnedForms(i) IsNot Nothing AndAlso 퀚쿿.OwnedForms(i).Visible AndAlso 퀚쿿.OwnedForms(i).Handle <> IntPtr.Zero Then
-                        If 퀚쿿.OwnedForms(i).Text <> a.fn.퀽쿼() AndAlso 퀚쿿.OwnedForms(i).Text <> a.fn.퀽큵() Then
+                    If gobjMDIWindow.OwnedForms(i) IsNot Nothing AndAlso gobjMDIWindow.OwnedForms(i).Visible AndAlso gobjMDIWindow.OwnedForms(i).Handle <> IntPtr.Zero Then
+                        If gobjMDIWindow.OwnedForms(i).Text <> a.fn.퀽쿼() AndAlso gobjMDIWindow.OwnedForms(i).Text <> a.fn.퀽큵() Then
                             If 퀎퀀 IsNot Nothing Then
                                 If 퀎퀀.Count > 0 Then
-                                    If 퀚쿿.OwnedForms(i).Name <> a.fn.퀽큃() AndAlso 퀚쿿.OwnedForms(i).Name <> a.fn.큃큂() AndAlso 퀚쿿.OwnedForms(i).Name <> a.fn.퀽퀵() Then
-                                        If 퀎퀀.Contains(CType(퀚쿿.OwnedForms(i), cmpForm)) Then
-                                            퀫(퀚쿿.OwnedForms(i).Handle)
+                                    If gobjMDIWindow.OwnedForms(i).Name <> a.fn.퀽큃() AndAlso gobjMDIWindow.OwnedForms(i).Name <> a.fn.큃큂() AndAlso gobjMDIWindow.OwnedForms(i).Name <> a.fn.퀽퀵() Then
+                                        If 퀎퀀.Contains(CType(gobjMDIWindow.OwnedForms(i), cmpForm)) Then
+                                            퀫(gobjMDIWindow.OwnedForms(i).Handle)
                                             bFound = True
                                             Return
                                         End If
                                     End If
-                                    If 퀔큹 IsNot Nothing Then
-                                        If 퀔큹.Visible AndAlso 퀔큹.Handle <> IntPtr.Zero Then
-                                            퀔큹.Focus()
+                                    If gobjFastOrderEntryPanel IsNot Nothing Then
+                                        If gobjFastOrderEntryPanel.Visible AndAlso gobjFastOrderEntryPanel.Handle <> IntPtr.Zero Then
+                                            gobjFastOrderEntryPanel.Focus()
                                             Exit Sub
                                         End If
                                     End If
-                                    If 퀔퀡 IsNot Nothing Then
-                                        If 퀔퀡.Visible AndAlso 퀔퀡.Handle <> IntPtr.Zero Then
-                                            퀫(퀔퀡.Handle)
+                                    If gobjFloatingOrderForm IsNot Nothing Then
+                                        If gobjFloatingOrderForm.Visible AndAlso gobjFloatingOrderForm.Handle <> IntPtr.Zero Then
+                                            퀫(gobjFloatingOrderForm.Handle)
                                             Exit Sub
                                         End If
                                     End If
@@ -102,18 +102,18 @@ Partial Module 퀭
             End If
             ' Reached only when nothing above took the focus. When 퀎퀀 is Nothing the method does
             ' nothing at all.
-            If 퀚쿿.ActiveMdiChild IsNot Nothing AndAlso 퀚쿿.ActiveMdiChild.Visible AndAlso 퀚쿿.ActiveMdiChild.Handle <> IntPtr.Zero Then
-                Logger.WriteLog(a.fn.퀽퀏() & 퀚쿿.ActiveMdiChild.Name)
-                퀫(퀚쿿.ActiveMdiChild.Handle)
+            If gobjMDIWindow.ActiveMdiChild IsNot Nothing AndAlso gobjMDIWindow.ActiveMdiChild.Visible AndAlso gobjMDIWindow.ActiveMdiChild.Handle <> IntPtr.Zero Then
+                Logger.WriteLog(a.fn.퀽퀏() & gobjMDIWindow.ActiveMdiChild.Name)
+                퀫(gobjMDIWindow.ActiveMdiChild.Handle)
                 '' Focusing Datagrid of mwForm
-                If 퀚쿿.ActiveMdiChild.Name = a.fn.큸퀝() Then
+                If gobjMDIWindow.ActiveMdiChild.Name = a.fn.큸퀝() Then
                     ' The grid is focused after the window itself. The cast relies on that name
                     ' belonging only to a frmMultiLegMW.
-                    CType(퀚쿿.ActiveMdiChild, frmMultiLegMW).mainWindow.objMKtWatchVM.dataGrid.Focus()
+                    CType(gobjMDIWindow.ActiveMdiChild, frmMultiLegMW).mainWindow.objMKtWatchVM.dataGrid.Focus()
                 End If
             Else
-                Logger.WriteLog(a.fn.퀽퀐() & 퀚쿿.Name)
-                퀫(퀚쿿.Handle)
+                Logger.WriteLog(a.fn.퀽퀐() & gobjMDIWindow.Name)
+                퀫(gobjMDIWindow.Handle)
             End If
         End If
     End Sub
@@ -135,7 +135,7 @@ Partial Module 퀭
                         iTabIndex = 퀎클
                     End If
                     If iTabIndex > 퀎클 Then
-                        If 퀚쿿.ActiveMdiChild IsNot Nothing Then
+                        If gobjMDIWindow.ActiveMdiChild IsNot Nothing Then
                             For Each Formname As String In 퀎큓.Keys
                                 If CType(퀎큓(Formname), cmpForm).Tag = iTabIndex Then
                                     If CType(퀎큓(Formname), cmpForm).Visible Then
@@ -151,10 +151,10 @@ Partial Module 퀭
                             Next
                             If 퀎큓.Count = 1 Then
                                 퀎퀂 = a.fn.퀈()
-                                If 퀚쿿.ActiveMdiChild IsNot Nothing AndAlso 퀚쿿.ActiveMdiChild.Visible AndAlso 퀚쿿.ActiveMdiChild.Handle <> IntPtr.Zero Then
-                                    퀫(퀚쿿.ActiveMdiChild.Handle)
+                                If gobjMDIWindow.ActiveMdiChild IsNot Nothing AndAlso gobjMDIWindow.ActiveMdiChild.Visible AndAlso gobjMDIWindow.ActiveMdiChild.Handle <> IntPtr.Zero Then
+                                    퀫(gobjMDIWindow.ActiveMdiChild.Handle)
                                 Else
-                                    퀫(퀚쿿.Handle)
+                                    퀫(gobjMDIWindow.Handle)
                                 End If
                             End If
                             If Not bHidden AndAlso iTabIndex <= 퀎클 Then
@@ -185,7 +185,7 @@ Partial Module 퀭
                                     bActivated = True
                                     bFound = True
                                 Else
-                                    퀫(퀚쿿.Handle)
+                                    퀫(gobjMDIWindow.Handle)
                                 End If
                                 Exit For
                             End If
@@ -202,10 +202,10 @@ Partial Module 퀭
                                 If 퀎큓(퀎퀂) IsNot Nothing Then
                                     퀫(CType(퀎큓(퀎퀂), cmpForm).Handle)
                                 Else
-                                    If 퀚쿿.ActiveMdiChild IsNot Nothing AndAlso 퀚쿿.ActiveMdiChild.Visible AndAlso 퀚쿿.ActiveMdiChild.Handle <> IntPtr.Zero Then
-                                        퀫(퀚쿿.ActiveMdiChild.Handle)
+                                    If gobjMDIWindow.ActiveMdiChild IsNot Nothing AndAlso gobjMDIWindow.ActiveMdiChild.Visible AndAlso gobjMDIWindow.ActiveMdiChild.Handle <> IntPtr.Zero Then
+                                        퀫(gobjMDIWindow.ActiveMdiChild.Handle)
                                     Else
-                                        퀫(퀚쿿.Handle)
+                                        퀫(gobjMDIWindow.Handle)
                                     End If
                                 End If
                                 Exit For
@@ -228,10 +228,10 @@ Partial Module 퀭
                             If 퀎큓(퀎퀂) IsNot Nothing Then
                                 퀫(CType(퀎큓(퀎퀂), cmpForm).Handle)
                             Else
-                                If 퀚쿿.ActiveMdiChild IsNot Nothing AndAlso 퀚쿿.ActiveMdiChild.Visible AndAlso 퀚쿿.ActiveMdiChild.Handle <> IntPtr.Zero Then
-                                    퀫(퀚쿿.ActiveMdiChild.Handle)
+                                If gobjMDIWindow.ActiveMdiChild IsNot Nothing AndAlso gobjMDIWindow.ActiveMdiChild.Visible AndAlso gobjMDIWindow.ActiveMdiChild.Handle <> IntPtr.Zero Then
+                                    퀫(gobjMDIWindow.ActiveMdiChild.Handle)
                                 Else
-                                    퀫(퀚쿿.Handle)
+                                    퀫(gobjMDIWindow.Handle)
                                 End If
                             End If
                             Exit For
@@ -255,7 +255,7 @@ Partial Module 퀭
                             End If
                         End If
                     Next
-                    If 퀚쿿.ActiveMdiChild IsNot Nothing Then 퀫(퀚쿿.ActiveMdiChild.Handle)
+                    If gobjMDIWindow.ActiveMdiChild IsNot Nothing Then 퀫(gobjMDIWindow.ActiveMdiChild.Handle)
                 End If
                 If bFound Then
                     ' Only a plain call, not a request for the next form, reactivates the current
@@ -334,23 +334,23 @@ Partial Module 퀭
     ''' handle if it does not exist yet.
     ''' </summary>
     Public Function 퀘(ByVal eHandle As IntPtr) As String
-        If 퀚쿿 IsNot Nothing Then
-            For Each frmOwned As Form In 퀚쿿.OwnedForms
+        If gobjMDIWindow IsNot Nothing Then
+            For Each frmOwned As Form In gobjMDIWindow.OwnedForms
                 If frmOwned.Handle = eHandle Then
                     Return frmOwned.Name
                 End If
             Next
-            For Each frmChild As Form In 퀚쿿.MdiChildren
+            For Each frmChild As Form In gobjMDIWindow.MdiChildren
                 If frmChild.Handle = eHandle Then
 
                     Return frmChild.Name
                 End If
             Next
-            If 퀚쿿.Handle = eHandle Then
-                Return 퀚쿿.Name
+            If gobjMDIWindow.Handle = eHandle Then
+                Return gobjMDIWindow.Name
             End If
         End If
-        ' Also returned when 퀚쿿 is Nothing.
+        ' Also returned when gobjMDIWindow is Nothing.
         Return a.fn.퀽퀭()
     End Function
     ''' <summary>
@@ -394,10 +394,10 @@ Partial Module 퀭
             ' Reloads colours for at most 퀚퀞 live windows. Nothing or disposed entries are skipped
             ' and not counted. An exception from one window ends the loop for all that follow,
             ' since it is swallowed.
-            For i = 0 To 퀚쿽.Count - 1
-                If 퀚쿽.Item(i) IsNot Nothing Then
-                    If Not 퀚쿽.Item(i).IsDisposed Then
-                        myMultiLegMW = 퀚쿽.Item(i)
+            For i = 0 To gobjMultiLegMWForms.Count - 1
+                If gobjMultiLegMWForms.Item(i) IsNot Nothing Then
+                    If Not gobjMultiLegMWForms.Item(i).IsDisposed Then
+                        myMultiLegMW = gobjMultiLegMWForms.Item(i)
                         myMultiLegMW.LoadUserSelectedColors()
                         iCount += 1
                         myMultiLegMW = Nothing
@@ -418,14 +418,14 @@ Partial Module 퀭
         Try
             Dim multilegForm As New frmMultiLegMW
 
-            ' MdiParent must be set before Show so the window opens inside 퀚쿿.
-            multilegForm.MdiParent = 퀚쿿
-            multilegForm.MarketWatchId = 쿾큯.DefaultMWID
+            ' MdiParent must be set before Show so the window opens inside gobjMDIWindow.
+            multilegForm.MdiParent = gobjMDIWindow
+            multilegForm.MarketWatchId = gobjSessionLoginDetails.DefaultMWID
             multilegForm.FormBorderStyle = FormBorderStyle.None
             multilegForm.Text = formName
             multilegForm.Show()
             multilegForm.LoadMultiLegMW(Token)
-            퀚쿽.Add(multilegForm)
+            gobjMultiLegMWForms.Add(multilegForm)
             multilegForm.ShowAddScrip((Not gblnShowAddScripControlSetting), False)
             Return True
         Catch ex As Exception
@@ -447,13 +447,13 @@ Partial Module 퀭
         Return 큕(eMain, ePrompt, eCaption, a.fn.퀈(), eButton, eIcon)
     End Function
     ''' <summary>
-    ''' The box is owned by 퀚쿿 when it exists, not by eMain. Focus then goes back to eMain, which
+    ''' The box is owned by gobjMDIWindow when it exists, not by eMain. Focus then goes back to eMain, which
     ''' must not be Nothing.
     ''' </summary>
     Public Function 큕(ByVal eMain As Form, ByVal ePrompt As String, ByVal eCaption As String, ByVal eTitle As String, ByVal eButton As MessageBoxButtons, ByVal eIcon As MessageBoxIcon) As DialogResult
         Dim eResult As DialogResult
-        If 퀚쿿 IsNot Nothing Then
-            eResult = System.Windows.Forms.MessageBox.Show(퀚쿿, ePrompt, eCaption, eButton, eIcon)
+        If gobjMDIWindow IsNot Nothing Then
+            eResult = System.Windows.Forms.MessageBox.Show(gobjMDIWindow, ePrompt, eCaption, eButton, eIcon)
         Else
             eResult = System.Windows.Forms.MessageBox.Show(ePrompt, eCaption, eButton, eIcon)
         End If

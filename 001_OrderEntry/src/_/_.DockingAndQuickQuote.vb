@@ -8,21 +8,21 @@ Partial Module 퀭
         ' 퀔퀳 is set only after both values are read and converted. A stored value that CBool
         ' cannot parse throws after gblnFitToColumnSetting may already have been updated, and the error is logged.
         Try
-            gblnFitToColumnSetting = CBool(Global.UserSettingsSQL.GetValueFromKey(퀚퀦, Global.UserSettingsSQL.FitToColumn, CStr(False)))
-            gblnFitToHeaderDataSetting = CBool(Global.UserSettingsSQL.GetValueFromKey(퀚퀦, Global.UserSettingsSQL.FitToHeaderData, CStr(False)))
+            gblnFitToColumnSetting = CBool(Global.UserSettingsSQL.GetValueFromKey(gobjUserSettingsSqlConn, Global.UserSettingsSQL.FitToColumn, CStr(False)))
+            gblnFitToHeaderDataSetting = CBool(Global.UserSettingsSQL.GetValueFromKey(gobjUserSettingsSqlConn, Global.UserSettingsSQL.FitToHeaderData, CStr(False)))
             퀔퀳 = True
         Catch ex As Exception
             Infrastructure.Logger.WriteLog(fn.퀽큭() & ex.Message)
         End Try
     End Sub
     ''' <summary>
-    ''' This matches 퀧 but reads through UserSettings with 퀎큸 instead of UserSettingsSQL. 큖 closes,
-    ''' disposes and clears 퀎큸.
+    ''' This matches 퀧 but reads through UserSettings with gobjUserSettingsSQLiteConn instead of UserSettingsSQL. 큖 closes,
+    ''' disposes and clears gobjUserSettingsSQLiteConn.
     ''' </summary>
     Public Sub 큂()
         Try
-            gblnFitToColumnAllSetting = CBool(Global.UserSettings.GetValueFromKey(퀎큸, Global.UserSettings.FitToColumnAll, CStr(False)))
-            gblnFitToHeaderDataAllSetting = CBool(Global.UserSettings.GetValueFromKey(퀎큸, Global.UserSettings.FitToHeaderDataAll, CStr(False)))
+            gblnFitToColumnAllSetting = CBool(Global.UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, Global.UserSettings.FitToColumnAll, CStr(False)))
+            gblnFitToHeaderDataAllSetting = CBool(Global.UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, Global.UserSettings.FitToHeaderDataAll, CStr(False)))
             퀔쿻 = True
         Catch ex As Exception
             Infrastructure.Logger.WriteLog(fn.큈큕() & ex.Message)
@@ -30,8 +30,8 @@ Partial Module 퀭
     End Sub
     Public Sub 퀧()
         Try
-            gblnFitToColumnAllSetting = CBool(Global.UserSettingsSQL.GetValueFromKey(퀚퀦, Global.UserSettingsSQL.FitToColumnAll, CStr(False)))
-            gblnFitToHeaderDataAllSetting = CBool(Global.UserSettingsSQL.GetValueFromKey(퀚퀦, Global.UserSettingsSQL.FitToHeaderDataAll, CStr(False)))
+            gblnFitToColumnAllSetting = CBool(Global.UserSettingsSQL.GetValueFromKey(gobjUserSettingsSqlConn, Global.UserSettingsSQL.FitToColumnAll, CStr(False)))
+            gblnFitToHeaderDataAllSetting = CBool(Global.UserSettingsSQL.GetValueFromKey(gobjUserSettingsSqlConn, Global.UserSettingsSQL.FitToHeaderDataAll, CStr(False)))
             퀔쿻 = True
         Catch ex As Exception
             Infrastructure.Logger.WriteLog(fn.큈퀫() & ex.Message)
@@ -55,12 +55,12 @@ Partial Module 퀭
             gstrArbitrageOrderVolumeValueSetting = fn.퀈()
             ' Close is called only when the connection is not already closed, then it is disposed
             ' and cleared, so a second logout skips this block.
-            If 퀎큸 IsNot Nothing Then
-                If 퀎큸.State <> ConnectionState.Closed Then
-                    퀎큸.Close()
+            If gobjUserSettingsSQLiteConn IsNot Nothing Then
+                If gobjUserSettingsSQLiteConn.State <> ConnectionState.Closed Then
+                    gobjUserSettingsSQLiteConn.Close()
                 End If
-                퀎큸.Dispose()
-                퀎큸 = Nothing
+                gobjUserSettingsSQLiteConn.Dispose()
+                gobjUserSettingsSQLiteConn = Nothing
             End If
 
             If 퀚퀍 IsNot Nothing Then
@@ -101,34 +101,34 @@ Partial Module 퀭
         Try
             ' Show and then Hide at zero opacity create the handle and run Load without the form
             ' appearing, so the sizing and AddScript below act on a loaded form.
-            If 쿾퀻 Is Nothing Then
-                쿾퀻 = New frmScripAdd
-                쿾퀻.ShowInTaskbar = False
-                쿾퀻.Opacity = 0
-                쿾퀻.SendToBack()
-                쿾퀻.Show()
-                쿾퀻.Hide()
-                CType(쿾퀻, frmScripAdd).큕.setCloseButton(gblnShowAddScripControlSetting)
+            If gobjScripAddForm Is Nothing Then
+                gobjScripAddForm = New frmScripAdd
+                gobjScripAddForm.ShowInTaskbar = False
+                gobjScripAddForm.Opacity = 0
+                gobjScripAddForm.SendToBack()
+                gobjScripAddForm.Show()
+                gobjScripAddForm.Hide()
+                CType(gobjScripAddForm, frmScripAdd).큕.setCloseButton(gblnShowAddScripControlSetting)
             End If
-            If Not 쿾퀻 Is Nothing Then
-                If 쿾퀻.Owner Is Nothing Then
-                    쿾퀻.Owner = 퀚쿿
+            If Not gobjScripAddForm Is Nothing Then
+                If gobjScripAddForm.Owner Is Nothing Then
+                    gobjScripAddForm.Owner = gobjMDIWindow
                 End If
                 ' A bar that is already visible with the same leg count only takes focus. On this
                 ' path the lists, market watch id and script passed in are not applied.
-                If CType(쿾퀻, frmScripAdd).mintNumberOfLegs = legCount Then
-                    If CType(쿾퀻, frmScripAdd).Visible Then
-                        CType(쿾퀻, frmScripAdd).Focus()
+                If CType(gobjScripAddForm, frmScripAdd).mintNumberOfLegs = legCount Then
+                    If CType(gobjScripAddForm, frmScripAdd).Visible Then
+                        CType(gobjScripAddForm, frmScripAdd).Focus()
                         Exit Sub
                     End If
                 End If
             End If
-            CType(쿾퀻, frmScripAdd).setActiveMW = lobj
-            CType(쿾퀻, frmScripAdd).setInitialInfo(legCount, firstList, secondList, thirdList, marketWatchId)
+            CType(gobjScripAddForm, frmScripAdd).setActiveMW = lobj
+            CType(gobjScripAddForm, frmScripAdd).setInitialInfo(legCount, firstList, secondList, thirdList, marketWatchId)
             ' Errors during layout are swallowed so that the ResumeLayout below always pairs with
             ' this SuspendLayout.
             Try
-                CType(쿾퀻, frmScripAdd).SuspendLayout()
+                CType(gobjScripAddForm, frmScripAdd).SuspendLayout()
                 If legCount > 1 Then
                     ' Each leg adds 23 pixels of bar height to a fixed base, and the base is 3
                     ' pixels larger when the width is at least 1600.
@@ -143,11 +143,11 @@ Partial Module 퀭
                     ' panel's bottom edge. With two legs on a wide screen, 80 + 46 = 126 and 126 -
                     ' 46 gives Top 80. A single leg gives 103 - 23 = 80 as well. Narrow screens
                     ' give 77 in both cases.
-                    CType(쿾퀻, frmScripAdd).Top = My.Forms.frmMDI.ElementHost1.Height - (23 * legCount)
-                    CType(쿾퀻, frmScripAdd).MinimumSize = New Size(1600, 23 * legCount)
-                    CType(쿾퀻, frmScripAdd).MaximumSize = New Size(Screen.PrimaryScreen.Bounds.Width, 23 * legCount)
-                    CType(쿾퀻, frmScripAdd).Size = New Size(Screen.PrimaryScreen.Bounds.Width, 23 * legCount)
-                    CType(쿾퀻, frmScripAdd).큕.Size = New Size(1600, 23 * legCount)
+                    CType(gobjScripAddForm, frmScripAdd).Top = My.Forms.frmMDI.ElementHost1.Height - (23 * legCount)
+                    CType(gobjScripAddForm, frmScripAdd).MinimumSize = New Size(1600, 23 * legCount)
+                    CType(gobjScripAddForm, frmScripAdd).MaximumSize = New Size(Screen.PrimaryScreen.Bounds.Width, 23 * legCount)
+                    CType(gobjScripAddForm, frmScripAdd).Size = New Size(Screen.PrimaryScreen.Bounds.Width, 23 * legCount)
+                    CType(gobjScripAddForm, frmScripAdd).큕.Size = New Size(1600, 23 * legCount)
                 Else
                     ' While 퀚큷 is True, single-leg calls leave the panel height as it is.
                     If Not 퀚큷 Then
@@ -158,21 +158,21 @@ Partial Module 퀭
                         End If
                         퀚큷 = True
                     End If
-                    CType(쿾퀻, frmScripAdd).Top = My.Forms.frmMDI.ElementHost1.Height - 23
-                    CType(쿾퀻, frmScripAdd).MinimumSize = New Size(1600, 23)
-                    CType(쿾퀻, frmScripAdd).MaximumSize = New Size(Screen.PrimaryScreen.Bounds.Width, 23)
-                    CType(쿾퀻, frmScripAdd).Size = New Size(Screen.PrimaryScreen.Bounds.Width, 23)
-                    CType(쿾퀻, frmScripAdd).큕.Size = New Size(1600, 23)
+                    CType(gobjScripAddForm, frmScripAdd).Top = My.Forms.frmMDI.ElementHost1.Height - 23
+                    CType(gobjScripAddForm, frmScripAdd).MinimumSize = New Size(1600, 23)
+                    CType(gobjScripAddForm, frmScripAdd).MaximumSize = New Size(Screen.PrimaryScreen.Bounds.Width, 23)
+                    CType(gobjScripAddForm, frmScripAdd).Size = New Size(Screen.PrimaryScreen.Bounds.Width, 23)
+                    CType(gobjScripAddForm, frmScripAdd).큕.Size = New Size(1600, 23)
                 End If
                 ' Opacity is a fraction from 0 to 1, and WinForms treats values above 1 as fully
                 ' opaque. This undoes the 0 set when the bar was created.
-                CType(쿾퀻, frmScripAdd).Opacity = 100
-                CType(쿾퀻, frmScripAdd).Visible = True
-                CType(쿾퀻, frmScripAdd).BringToFront()
-                CType(쿾퀻, frmScripAdd).mintNumberOfLegs = legCount
+                CType(gobjScripAddForm, frmScripAdd).Opacity = 100
+                CType(gobjScripAddForm, frmScripAdd).Visible = True
+                CType(gobjScripAddForm, frmScripAdd).BringToFront()
+                CType(gobjScripAddForm, frmScripAdd).mintNumberOfLegs = legCount
                 퀚큞 = legCount
-                CType(쿾퀻, frmScripAdd).AddScript(script)
-                CType(쿾퀻, frmScripAdd).Activate()
+                CType(gobjScripAddForm, frmScripAdd).AddScript(script)
+                CType(gobjScripAddForm, frmScripAdd).Activate()
                 If Not 퀚큷 Then
                     My.Forms.frmMDI.ElementHost1.Height = My.Forms.frmMDI.ElementHost1.Height + 23
                     퀚큷 = True
@@ -182,7 +182,7 @@ Partial Module 퀭
             Catch ex As Exception
 
             End Try
-            CType(쿾퀻, frmScripAdd).ResumeLayout()
+            CType(gobjScripAddForm, frmScripAdd).ResumeLayout()
         Catch ex As Exception
         End Try
     End Sub
@@ -191,56 +191,56 @@ Partial Module 퀭
         Try
             ' With showBar False this call does nothing.
             If showBar Then
-                If 쿾큟 Is Nothing Then
-                    쿾큟 = New frmScripAddNew
-                    쿾큟.ShowInTaskbar = False
-                    쿾큟.Opacity = 0
-                    쿾큟.SendToBack()
-                    쿾큟.Show()
-                    쿾큟.Hide()
-                    CType(쿾큟, frmScripAddNew).큕.setCloseButton(gblnShowAddScripControlSetting)
+                If gobjScripAddNewForm Is Nothing Then
+                    gobjScripAddNewForm = New frmScripAddNew
+                    gobjScripAddNewForm.ShowInTaskbar = False
+                    gobjScripAddNewForm.Opacity = 0
+                    gobjScripAddNewForm.SendToBack()
+                    gobjScripAddNewForm.Show()
+                    gobjScripAddNewForm.Hide()
+                    CType(gobjScripAddNewForm, frmScripAddNew).큕.setCloseButton(gblnShowAddScripControlSetting)
                 End If
-                If Not 쿾큟 Is Nothing Then
-                    If 쿾큟.Owner Is Nothing Then
-                        쿾큟.Owner = 퀚쿿
+                If Not gobjScripAddNewForm Is Nothing Then
+                    If gobjScripAddNewForm.Owner Is Nothing Then
+                        gobjScripAddNewForm.Owner = gobjMDIWindow
                     End If
                 End If
 
                 ' Unlike the frmMultiLegMW_1 overload, there is no early exit for a bar that is
                 ' already visible, so every call reapplies the lists and the script.
-                CType(쿾큟, frmScripAddNew).setActiveMW = lobj
-                CType(쿾큟, frmScripAddNew).setInitialInfo(legCount, firstList, secondList, thirdList, marketWatchId)
+                CType(gobjScripAddNewForm, frmScripAddNew).setActiveMW = lobj
+                CType(gobjScripAddNewForm, frmScripAddNew).setInitialInfo(legCount, firstList, secondList, thirdList, marketWatchId)
                 Try
-                    CType(쿾큟, frmScripAddNew).SuspendLayout()
+                    CType(gobjScripAddNewForm, frmScripAddNew).SuspendLayout()
                     If legCount > 1 Then
                         ' Here the base is 77 whatever the screen width. For example, three legs
                         ' give 77 + 69 = 146 and Top 77.
                         My.Forms.frmMDI.ElementHost1.Height = 77 + (23 * legCount)
                         퀚큷 = True
-                        CType(쿾큟, frmScripAddNew).Top = My.Forms.frmMDI.ElementHost1.Height - (23 * legCount)
-                        CType(쿾큟, frmScripAddNew).MinimumSize = New Size(1600, 23 * legCount)
-                        CType(쿾큟, frmScripAddNew).MaximumSize = New Size(Screen.PrimaryScreen.Bounds.Width, 23 * legCount)
-                        CType(쿾큟, frmScripAddNew).Size = New Size(Screen.PrimaryScreen.Bounds.Width, 23 * legCount)
-                        CType(쿾큟, frmScripAddNew).퀫.Size = New Size(1600, 23 * legCount)
+                        CType(gobjScripAddNewForm, frmScripAddNew).Top = My.Forms.frmMDI.ElementHost1.Height - (23 * legCount)
+                        CType(gobjScripAddNewForm, frmScripAddNew).MinimumSize = New Size(1600, 23 * legCount)
+                        CType(gobjScripAddNewForm, frmScripAddNew).MaximumSize = New Size(Screen.PrimaryScreen.Bounds.Width, 23 * legCount)
+                        CType(gobjScripAddNewForm, frmScripAddNew).Size = New Size(Screen.PrimaryScreen.Bounds.Width, 23 * legCount)
+                        CType(gobjScripAddNewForm, frmScripAddNew).퀫.Size = New Size(1600, 23 * legCount)
                     Else
                         If Not 퀚큷 Then
                             My.Forms.frmMDI.ElementHost1.Height = 100
                             퀚큷 = True
                         End If
                         My.Forms.frmMDI.ElementHost1.Height = 100
-                        CType(쿾큟, frmScripAddNew).Top = My.Forms.frmMDI.ElementHost1.Height - 23
-                        CType(쿾큟, frmScripAddNew).MinimumSize = New Size(1600, 23)
-                        CType(쿾큟, frmScripAddNew).MaximumSize = New Size(Screen.PrimaryScreen.Bounds.Width, 23)
-                        CType(쿾큟, frmScripAddNew).Size = New Size(Screen.PrimaryScreen.Bounds.Width, 23)
-                        CType(쿾큟, frmScripAddNew).큕.Size = New Size(1600, 23)
+                        CType(gobjScripAddNewForm, frmScripAddNew).Top = My.Forms.frmMDI.ElementHost1.Height - 23
+                        CType(gobjScripAddNewForm, frmScripAddNew).MinimumSize = New Size(1600, 23)
+                        CType(gobjScripAddNewForm, frmScripAddNew).MaximumSize = New Size(Screen.PrimaryScreen.Bounds.Width, 23)
+                        CType(gobjScripAddNewForm, frmScripAddNew).Size = New Size(Screen.PrimaryScreen.Bounds.Width, 23)
+                        CType(gobjScripAddNewForm, frmScripAddNew).큕.Size = New Size(1600, 23)
                     End If
-                    CType(쿾큟, frmScripAddNew).Opacity = 100
-                    CType(쿾큟, frmScripAddNew).Visible = True
-                    CType(쿾큟, frmScripAddNew).BringToFront()
-                    CType(쿾큟, frmScripAddNew).mintNumberOfLegs = legCount
+                    CType(gobjScripAddNewForm, frmScripAddNew).Opacity = 100
+                    CType(gobjScripAddNewForm, frmScripAddNew).Visible = True
+                    CType(gobjScripAddNewForm, frmScripAddNew).BringToFront()
+                    CType(gobjScripAddNewForm, frmScripAddNew).mintNumberOfLegs = legCount
                     퀚큞 = legCount
-                    CType(쿾큟, frmScripAddNew).AddScript(script)
-                    CType(쿾큟, frmScripAddNew).Activate()
+                    CType(gobjScripAddNewForm, frmScripAddNew).AddScript(script)
+                    CType(gobjScripAddNewForm, frmScripAddNew).Activate()
                     If Not 퀚큷 Then
                         My.Forms.frmMDI.ElementHost1.Height = My.Forms.frmMDI.ElementHost1.Height + 23
                         퀚큷 = True
@@ -250,7 +250,7 @@ Partial Module 퀭
                 Catch ex As Exception
 
                 End Try
-                CType(쿾큟, frmScripAddNew).ResumeLayout()
+                CType(gobjScripAddNewForm, frmScripAddNew).ResumeLayout()
             End If
 
         Catch ex As Exception
@@ -304,30 +304,30 @@ Partial Module 퀭
     ''' </summary>
     Public Sub 퀫(ByVal legCount As Short, ByVal firstList As ArrayList, ByVal secondList As ArrayList, ByVal thirdList As ArrayList, ByVal marketWatchId As Long, ByRef lobj As frmMultiLegMW_1, ByVal script As String)
         Try
-            If 쿾퀻 Is Nothing Then
-                쿾퀻 = New frmScripAdd
-                퀚쿿.AddOwnedForm(쿾퀻)
+            If gobjScripAddForm Is Nothing Then
+                gobjScripAddForm = New frmScripAdd
+                gobjMDIWindow.AddOwnedForm(gobjScripAddForm)
             End If
-            CType(쿾퀻, frmScripAdd).setActiveMW = CType(lobj, frmMultiLegMW_1)
-            CType(쿾퀻, frmScripAdd).setInitialInfo(legCount, firstList, secondList, thirdList, marketWatchId)
+            CType(gobjScripAddForm, frmScripAdd).setActiveMW = CType(lobj, frmMultiLegMW_1)
+            CType(gobjScripAddForm, frmScripAdd).setInitialInfo(legCount, firstList, secondList, thirdList, marketWatchId)
             Try
-                CType(쿾퀻, frmScripAdd).Visible = False
-                CType(쿾퀻, frmScripAdd).SuspendLayout()
-                CType(쿾퀻, frmScripAdd).MinimumSize = New Size(1250, 70)
-                CType(쿾퀻, frmScripAdd).MaximumSize = New Size(1250, 70)
-                CType(쿾퀻, frmScripAdd).Size = New Size(1250, 70)
-                CType(쿾퀻, frmScripAdd).Size = New Size(1250, 70)
-                CType(쿾퀻, frmScripAdd).큕.MinimumSize = New Size(1250, 70)
-                CType(쿾퀻, frmScripAdd).큕.MaximumSize = New Size(1250, 70)
-                CType(쿾퀻, frmScripAdd).큕.Size = New Size(1250, 70)
-                CType(쿾퀻, frmScripAdd).큕.Size = New Size(1250, 70)
-                CType(쿾퀻, frmScripAdd).Show()
-                CType(쿾퀻, frmScripAdd).AddScript(script)
-                CType(쿾퀻, frmScripAdd).Activate()
+                CType(gobjScripAddForm, frmScripAdd).Visible = False
+                CType(gobjScripAddForm, frmScripAdd).SuspendLayout()
+                CType(gobjScripAddForm, frmScripAdd).MinimumSize = New Size(1250, 70)
+                CType(gobjScripAddForm, frmScripAdd).MaximumSize = New Size(1250, 70)
+                CType(gobjScripAddForm, frmScripAdd).Size = New Size(1250, 70)
+                CType(gobjScripAddForm, frmScripAdd).Size = New Size(1250, 70)
+                CType(gobjScripAddForm, frmScripAdd).큕.MinimumSize = New Size(1250, 70)
+                CType(gobjScripAddForm, frmScripAdd).큕.MaximumSize = New Size(1250, 70)
+                CType(gobjScripAddForm, frmScripAdd).큕.Size = New Size(1250, 70)
+                CType(gobjScripAddForm, frmScripAdd).큕.Size = New Size(1250, 70)
+                CType(gobjScripAddForm, frmScripAdd).Show()
+                CType(gobjScripAddForm, frmScripAdd).AddScript(script)
+                CType(gobjScripAddForm, frmScripAdd).Activate()
             Catch ex As Exception
 
             End Try
-            CType(쿾퀻, frmScripAdd).ResumeLayout()
+            CType(gobjScripAddForm, frmScripAdd).ResumeLayout()
         Catch ex As Exception
         End Try
     End Sub
@@ -463,7 +463,7 @@ Partial Module 퀭
     ''' </summary>
     Public Function 큕(ByVal formType As Type) As System.Windows.Forms.Form
 
-        For Each child As System.Windows.Forms.Form In 퀚쿿.MdiChildren
+        For Each child As System.Windows.Forms.Form In gobjMDIWindow.MdiChildren
             If child.GetType Is GetType(frmMultiLegMW_1) Then
             Else
                 If child.GetType Is formType Then
@@ -480,7 +480,7 @@ Partial Module 퀭
         ' typeName must be the namespace-qualified name of a type in this assembly. An unknown
         ' name gives Nothing, and then no child matches.
         formType = System.Reflection.Assembly.GetExecutingAssembly.GetType(typeName)
-        For Each child In 퀚쿿.MdiChildren
+        For Each child In gobjMDIWindow.MdiChildren
             If child.GetType Is formType Then Return child
         Next
         Return Nothing
@@ -491,22 +491,22 @@ Partial Module 퀭
         Dim child As System.Windows.Forms.Form
 
         formType = System.Reflection.Assembly.GetExecutingAssembly.GetType(typeName)
-        For Each child In 퀚쿿.MdiChildren
+        For Each child In gobjMDIWindow.MdiChildren
             If child.GetType Is formType Then Return child
         Next
         newForm = Nothing
         Try
             ' An unknown type name makes CreateInstance throw; the error is logged and Nothing is
-            ' returned. The new form is not shown, and it is attached to 퀚쿿 only when 쿾퀨 is True.
+            ' returned. The new form is not shown, and it is attached to gobjMDIWindow only when 쿾퀨 is True.
             ' If it is not a cmpForm, the cast throws after creation, so the form is returned with
             ' no parent or owner.
             newForm = Activator.CreateInstance(formType)
             If newForm IsNot Nothing Then
                 If 쿾퀨 Then
                     If CType(newForm, GUI.cmpForm).IS_MWLinked = False Then
-                        CType(newForm, System.Windows.Forms.Form).MdiParent = 퀚쿿
+                        CType(newForm, System.Windows.Forms.Form).MdiParent = gobjMDIWindow
                     Else
-                        CType(newForm, System.Windows.Forms.Form).Owner = 퀚쿿
+                        CType(newForm, System.Windows.Forms.Form).Owner = gobjMDIWindow
 
                     End If
 
@@ -525,7 +525,7 @@ Partial Module 퀭
         ' list.
         Dim forms As ArrayList = Nothing
 
-        For Each child In 퀚쿿.MdiChildren
+        For Each child In gobjMDIWindow.MdiChildren
             If child.GetType Is formType Then
                 If forms Is Nothing Then
                     forms = New ArrayList
@@ -622,15 +622,15 @@ Partial Module 퀭
         ' yields 0. The name is trimmed and upper-cased before the lookup, and an exchange id of 0
         ' means no window is opened.
         If Not exchange Is Nothing AndAlso exchange.Length > 0 Then
-            exchangeId = CInt(쿾큇.GetExchangeId(exchange))
+            exchangeId = CInt(gobjSessionEMS.GetExchangeId(exchange))
         End If
 
         If exchangeId = 0 Then
             If indexName Is Nothing OrElse indexName.Trim = fn.퀈() Then
                 Exit Sub
             Else
-                If 쿾퀸.gobjIndicesByName IsNot Nothing Then
-                    indice = CType(쿾퀸.gobjIndicesByName(indexName.Trim().ToUpper), Utilities.UtilitiesHelper.Indices)
+                If gobjSessionScript.gobjIndicesByName IsNot Nothing Then
+                    indice = CType(gobjSessionScript.gobjIndicesByName(indexName.Trim().ToUpper), Utilities.UtilitiesHelper.Indices)
 
                     If indice IsNot Nothing Then
                         exchangeId = CInt(indice.Source)
@@ -645,19 +645,19 @@ Partial Module 퀭
         Try
             ' Each call opens a new frmIndices; the earlier reference is dropped here without
             ' being closed.
-            If 퀎큊 IsNot Nothing Then
-                퀎큊 = Nothing
+            If gobjIndicesForm IsNot Nothing Then
+                gobjIndicesForm = Nothing
             End If
-            퀎큊 = New frmIndices
-            CType(퀎큊, System.Windows.Forms.Form).ShowInTaskbar = False
-            퀎큊.WindowState = FormWindowState.Normal
-            퀎큊.Indice.Source = CStr(exchangeId)
-            퀎큊.Indice.Segment = CStr(1)
-            퀎큊.SetFormDetails()
+            gobjIndicesForm = New frmIndices
+            CType(gobjIndicesForm, System.Windows.Forms.Form).ShowInTaskbar = False
+            gobjIndicesForm.WindowState = FormWindowState.Normal
+            gobjIndicesForm.Indice.Source = CStr(exchangeId)
+            gobjIndicesForm.Indice.Segment = CStr(1)
+            gobjIndicesForm.SetFormDetails()
 
-            CType(퀎큊, Control).Show()
-            퀎큊.퀀().mintSortableColumn = CShort(퀎큊.퀀().GetColumnIndexFromName(fn.큈큞()))
-            퀎큊.퀀().AutoShort()
+            CType(gobjIndicesForm, Control).Show()
+            gobjIndicesForm.퀀().mintSortableColumn = CShort(gobjIndicesForm.퀀().GetColumnIndexFromName(fn.큈큞()))
+            gobjIndicesForm.퀀().AutoShort()
         Catch ex As Exception
             Infrastructure.Logger.WriteLog(fn.큨큪() & ex.Message)
             Infrastructure.Logger.WriteLog(fn.큨큪() & ex.StackTrace)

@@ -36,7 +36,7 @@ Partial Module 퀭
 
 
     Public 퀔퀨 As Hashtable
-    Public 퀚큙 As Utilities.BusinessLogic
+    Public gobjSessionBusinessLogic As Utilities.BusinessLogic
 
     Private 퀿퀢() As String
     Private 퀿퀊() As String
@@ -79,19 +79,19 @@ Partial Module 퀭
                     If myEntry.Value >= 2 Then
                         If myEntry.Key = a.fn.큱퀪() Then
 
-                            strMessage(CInt(frmListOrders.OrderLocationHash(myEntry.Key))) = 쿾큇.GetExchangeId(objRs.getFieldByName(index + 5, myEntry.Key, 1))
+                            strMessage(CInt(frmListOrders.OrderLocationHash(myEntry.Key))) = gobjSessionEMS.GetExchangeId(objRs.getFieldByName(index + 5, myEntry.Key, 1))
 
                         ElseIf myEntry.Key = a.fn.퀽큐() Then
                             ' For the futures segment, the market value is decided by a second
                             ' field, giving either the currency or the derivative market value.
-                            If 쿾큇.GetSegmentId(objRs.getFieldByName(index + 5, myEntry.Key, 1)) = Constants.General.SGT_FUTURES_VALUE Then
+                            If gobjSessionEMS.GetSegmentId(objRs.getFieldByName(index + 5, myEntry.Key, 1)) = Constants.General.SGT_FUTURES_VALUE Then
                                 If objRs.getFieldByName(index + 5, a.fn.퀽퀤(), 1).Trim().ToUpper() = a.fn.퀽퀛() Then
                                     strMessage(CInt(frmListOrders.OrderLocationHash(myEntry.Key))) = Constants.General.MKT_CURRENCY_VALUE
                                 Else
                                     strMessage(CInt(frmListOrders.OrderLocationHash(myEntry.Key))) = Constants.General.MKT_DERIVATIVE_VALUE
                                 End If
                             Else
-                                strMessage(CInt(frmListOrders.OrderLocationHash(myEntry.Key))) = 쿾큇.GetSegmentId(objRs.getFieldByName(index + 5, myEntry.Key, 1))
+                                strMessage(CInt(frmListOrders.OrderLocationHash(myEntry.Key))) = gobjSessionEMS.GetSegmentId(objRs.getFieldByName(index + 5, myEntry.Key, 1))
                             End If
 
                         ElseIf myEntry.Key = a.fn.큳큇() Then
@@ -182,17 +182,17 @@ Partial Module 퀭
                     If myEntry.Value >= 2 Then
                         If myEntry.Key = a.fn.큱퀪() Then
 
-                            strMessage(CInt(frmListOrders.TradeLocationHash(myEntry.Key))) = 쿾큇.GetExchangeId(objRs.getFieldByName(index + 5, myEntry.Key, 1))
+                            strMessage(CInt(frmListOrders.TradeLocationHash(myEntry.Key))) = gobjSessionEMS.GetExchangeId(objRs.getFieldByName(index + 5, myEntry.Key, 1))
 
                         ElseIf myEntry.Key = a.fn.퀽큐() Then
-                            If 쿾큇.GetSegmentId(objRs.getFieldByName(index + 5, myEntry.Key, 1)) = Constants.General.SGT_FUTURES_VALUE Then
+                            If gobjSessionEMS.GetSegmentId(objRs.getFieldByName(index + 5, myEntry.Key, 1)) = Constants.General.SGT_FUTURES_VALUE Then
                                 If objRs.getFieldByName(index + 5, a.fn.퀽퀤(), 1).Trim().ToUpper() = a.fn.퀽퀛() Then
                                     strMessage(CInt(frmListOrders.TradeLocationHash(myEntry.Key))) = Constants.General.MKT_CURRENCY_VALUE
                                 Else
                                     strMessage(CInt(frmListOrders.TradeLocationHash(myEntry.Key))) = Constants.General.MKT_DERIVATIVE_VALUE
                                 End If
                             Else
-                                strMessage(CInt(frmListOrders.TradeLocationHash(myEntry.Key))) = 쿾큇.GetSegmentId(objRs.getFieldByName(index + 5, myEntry.Key, 1))
+                                strMessage(CInt(frmListOrders.TradeLocationHash(myEntry.Key))) = gobjSessionEMS.GetSegmentId(objRs.getFieldByName(index + 5, myEntry.Key, 1))
                             End If
 
                         ElseIf myEntry.Key = a.fn.큳큇() Then
@@ -475,8 +475,8 @@ Partial Module 퀭
         퀿퀊(EnumRequestData.Series) = a.fn.퀈()
         퀿퀊(EnumRequestData.InstrumentType) = a.fn.퀈()
         퀿퀊(EnumRequestData.OptionType) = a.fn.퀈()
-        퀿퀊(EnumRequestData.User) = 쿾큯.UserLoginId
-        퀿퀊(EnumRequestData.Account) = 쿾큯.UserLoginId
+        퀿퀊(EnumRequestData.User) = gobjSessionLoginDetails.UserLoginId
+        퀿퀊(EnumRequestData.Account) = gobjSessionLoginDetails.UserLoginId
         퀿퀊(EnumRequestData.Intraday) = a.fn.퀈()
         퀿퀊(EnumRequestData.BuySellIndicator) = a.fn.퀈()
         퀿퀊(EnumRequestData.Group) = a.fn.퀈()
@@ -497,7 +497,7 @@ Partial Module 퀭
             ' FileMode.Create overwrites an existing file.
             Dim fs As System.IO.FileStream = New System.IO.FileStream(Application.StartupPath & a.fn.퀽큄(), System.IO.FileMode.Create)
             Dim formatter As System.Runtime.Serialization.Formatters.Binary.BinaryFormatter = New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
-            Dim objBusinessLogic As Utilities.BusinessLogic = 퀚큙
+            Dim objBusinessLogic As Utilities.BusinessLogic = gobjSessionBusinessLogic
             ' Makes the DataTable serialize in binary form instead of XML, which keeps the file
             ' smaller.
             objBusinessLogic.ScriptDetails.DTEXMKTINSTNMwise.RemotingFormat = SerializationFormat.Binary

@@ -18,85 +18,85 @@ Partial Module 퀭
 
         Try
             ' The settings table must be opened for this user before any GetValueFromKey call
-            ' below reads from 퀎큸.
-            UserSettings.OpenTable(퀎큸, 쿾큯.UserId)
+            ' below reads from gobjUserSettingsSQLiteConn.
+            UserSettings.OpenTable(gobjUserSettingsSQLiteConn, gobjSessionLoginDetails.UserId)
             퀠()
 
 
             'user configuratons 
-            쿾큯.DefaultMWID = UserSettings.GetValueFromKey(퀎큸, UserSettings.DefaultMarketWatch, 1)
+            gobjSessionLoginDetails.DefaultMWID = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.DefaultMarketWatch, 1)
 
 
-            glngDelayInScripSearchInMWSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.DelayInScripSearchInMW, 2)
-            glngDelayInUserSearchSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.DelayInUserSearch, 2)
+            glngDelayInScripSearchInMWSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.DelayInScripSearchInMW, 2)
+            glngDelayInUserSearchSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.DelayInUserSearch, 2)
             '************************************************
             '*************USER SEARCH PARAMETERS*************
-            gblnSearchByLoginIDSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.SearchByLoginID, True)
+            gblnSearchByLoginIDSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.SearchByLoginID, True)
             ' The user search control is given the same flag that is stored in the module.
             LoginBackOfficeIdControl.User.SearchByLoginId = gblnSearchByLoginIDSetting
 
-            gblnSearchByFirstNameSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.SearchByFirstName, True)
+            gblnSearchByFirstNameSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.SearchByFirstName, True)
             ' The first-name search flag is pushed into the search control as well.
             LoginBackOfficeIdControl.User.SearchByFirstName = gblnSearchByFirstNameSetting
 
-            gblnSearchByLastNameSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.SearchByLastName, True)
+            gblnSearchByLastNameSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.SearchByLastName, True)
             ' The last-name search flag is pushed into the search control as well.
             LoginBackOfficeIdControl.User.SearchByLastName = gblnSearchByLastNameSetting
             '************************************************
 
-            glngMaxCacheUserCollectionCountSetting = CLng(UserSettings.GetValueFromKey(퀎큸, UserSettings.MaxCacheUserCollectionCount, 20000))
-            gintImpVolIntrestRateSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.ImpVolIntrestRate, 9)
-            gintImpVolDividentRateSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.ImpVolDividentRate, 0)
+            glngMaxCacheUserCollectionCountSetting = CLng(UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.MaxCacheUserCollectionCount, 20000))
+            gintImpVolIntrestRateSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.ImpVolIntrestRate, 9)
+            gintImpVolDividentRateSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.ImpVolDividentRate, 0)
 
             'User senstitive options.
-            gblnMultipleF6AllowSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.MultipleF6Allow, False)
-            gblnTruncatePolicyAvgPrcSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.TruncatePolicyAvgPrc, True)
-            gblnThousandSeparatorSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.ThousandSeparator, False)
-            gblnShowAdminPopUpSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.ShowAdminPopUp, True)
-            gblnDisableConfirmationPopUpSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.DisableConfirmationPopUp, False)
+            gblnMultipleF6AllowSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.MultipleF6Allow, False)
+            gblnTruncatePolicyAvgPrcSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.TruncatePolicyAvgPrc, True)
+            gblnThousandSeparatorSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.ThousandSeparator, False)
+            gblnShowAdminPopUpSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.ShowAdminPopUp, True)
+            gblnDisableConfirmationPopUpSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.DisableConfirmationPopUp, False)
             ' Order entry keeps the client between orders when this is set.
-            OrderEntry.BuySellControl.RETAIN_CLIENT = UserSettings.GetValueFromKey(퀎큸, UserSettings.RetainClient, False)
+            OrderEntry.BuySellControl.RETAIN_CLIENT = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.RetainClient, False)
             ' The quote order-entry form mirrors the value just read, so this line has to stay
             ' after the one above.
             frmQuoteOrderEntry.RETAIN_CLIENT = OrderEntry.BuySellControl.RETAIN_CLIENT
 
 
-            gstrReportAccountPrefixSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.ReportAccountPrefix, 퀿큺)
+            gstrReportAccountPrefixSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.ReportAccountPrefix, 퀿큺)
             ' The back-office control uses the same account prefix as the reports.
             LoginBackOfficeIdControl.BackOffice.AccountPrefix = gstrReportAccountPrefixSetting
 
-            gblnRefreshBooksOnBroadcastSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.RefreshBooksOnBroadcast, False)
-            gblnRefreshMTMInNetPostionSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.RefreshMTMInNetPostion, False)
-            gblnShowOnlineMTMPLSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.ShowOnlineMTMPL, False)
+            gblnRefreshBooksOnBroadcastSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.RefreshBooksOnBroadcast, False)
+            gblnRefreshMTMInNetPostionSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.RefreshMTMInNetPostion, False)
+            gblnShowOnlineMTMPLSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.ShowOnlineMTMPL, False)
             gblnShowOnlineMTMPLSetting = False 'Despite enabling the FL the data shall not be visible in NP
 
-            gblnFloatingIndicesSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.FloatingIndices, False)
+            gblnFloatingIndicesSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.FloatingIndices, False)
 
-            gblnShowAdminOrderTradeMessageSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.ShowAdminOrderTradeMessage, False)
+            gblnShowAdminOrderTradeMessageSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.ShowAdminOrderTradeMessage, False)
 
-            gintHighlightedDecimalSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.HighlightedDecimal, 2)
-            gintBSECOMMDecimalSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.BSECOMMDecimal, 2)
+            gintHighlightedDecimalSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.HighlightedDecimal, 2)
+            gintBSECOMMDecimalSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.BSECOMMDecimal, 2)
 
 
-            gblnDisplaySelectedContractInAddSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.DisplaySelectedContractInAdd, False)
+            gblnDisplaySelectedContractInAddSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.DisplaySelectedContractInAdd, False)
             ' This seeds the back-office id that order entry treats as coming from the previous
             ' order.
-            OrderEntry.BuySellControl.BACKOFFICE_ID_OF_PREVIOUS_ORDER = UserSettings.GetValueFromKey(퀎큸, UserSettings.AccountCode, 퀿큺)
-            gblnDoNotCloseMWonLockSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.DoNotCloseMWonLock, False)
-            gblnSaveWindowLocationAndStateSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.SaveWindowLocationAndState, False)
-            gblnShowDownloadScriptsWarningOnLoginSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.ShowDownloadScriptsWarningOnLogin, True)
+            OrderEntry.BuySellControl.BACKOFFICE_ID_OF_PREVIOUS_ORDER = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.AccountCode, 퀿큺)
+            gblnDoNotCloseMWonLockSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.DoNotCloseMWonLock, False)
+            gblnSaveWindowLocationAndStateSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.SaveWindowLocationAndState, False)
+            gblnShowDownloadScriptsWarningOnLoginSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.ShowDownloadScriptsWarningOnLogin, True)
 
-            gstrArbitrageOrderPriceTypeSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.ArbitrageOrderPriceType, Constants.General.ARBITRAGE_ORDERPRICE_TYPE_LTP)
-            gstrArbitrageOrderVolumeTypeSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.ArbitrageOrderVolumeType, Constants.General.ARBITRAGE_ORDERVOLUME_TYPE_FIXED)
-            gstrArbitrageOrderVolumeValueSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.ArbitrageOrderVolumeValue, 퀿큺)
+            gstrArbitrageOrderPriceTypeSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.ArbitrageOrderPriceType, Constants.General.ARBITRAGE_ORDERPRICE_TYPE_LTP)
+            gstrArbitrageOrderVolumeTypeSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.ArbitrageOrderVolumeType, Constants.General.ARBITRAGE_ORDERVOLUME_TYPE_FIXED)
+            gstrArbitrageOrderVolumeValueSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.ArbitrageOrderVolumeValue, 퀿큺)
 
-            gblnShowOrderDetailsSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.ShowOrderDetails, False)
+            gblnShowOrderDetailsSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.ShowOrderDetails, False)
 
-            퀔퀯 = UserSettings.GetValueFromKey(퀎큸, UserSettings.FocusOnOrderControl, 퀯퀀.oqty)
-            gblnShowSingleLineBroadCastSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.ShowSingleLineBroadCast, False)
-            gblnSetSingleLineFontColourOnlySetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.SetSingleLineFontColourOnly, False)
+            퀔퀯 = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.FocusOnOrderControl, 퀯퀀.oqty)
+            gblnShowSingleLineBroadCastSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.ShowSingleLineBroadCast, False)
+            gblnSetSingleLineFontColourOnlySetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.SetSingleLineFontColourOnly, False)
 
-            gblnShowExchangeMesagesSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.ShowExchangeMesages, False)
+            gblnShowExchangeMesagesSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.ShowExchangeMesages, False)
 
             ' This runs before the interactive font is chosen below, which prefers 퀚클 over the
             ' stored value when 퀚클 is set.
@@ -105,66 +105,66 @@ Partial Module 퀭
             '******************** FONT AND COLOR ******************
             If 퀚클 IsNot Nothing Then
                 gstrSelectedInteractiveMessageFontSetting = 퀚클
-            Else : gstrSelectedInteractiveMessageFontSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.SelectedInteractiveMessageFont, Constants.General.INTERACTIVE_FONT)
+            Else : gstrSelectedInteractiveMessageFontSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.SelectedInteractiveMessageFont, Constants.General.INTERACTIVE_FONT)
 
             End If
 
-            gstrSelectedIndicesFontSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.SelectedIndicesFont, Constants.General.INDICES_FONT)
-            gstrBUYConfirmMsgColorSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.BUYConfirmMsgColor, Constants.General.BUYConfirmMsgColor)
-            gstrSELLConfirmMsgColorSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.SELLConfirmMsgColor, Constants.General.SELLConfirmMsgColor)
-            gstrBUYTradeMsgColorSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.BUYTradeMsgColor, Constants.General.BUYTradeMsgColor)
-            gstrSELLTradeMsgColorSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.SELLTradeMsgColor, Constants.General.SELLTradeMsgColor)
+            gstrSelectedIndicesFontSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.SelectedIndicesFont, Constants.General.INDICES_FONT)
+            gstrBUYConfirmMsgColorSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.BUYConfirmMsgColor, Constants.General.BUYConfirmMsgColor)
+            gstrSELLConfirmMsgColorSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.SELLConfirmMsgColor, Constants.General.SELLConfirmMsgColor)
+            gstrBUYTradeMsgColorSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.BUYTradeMsgColor, Constants.General.BUYTradeMsgColor)
+            gstrSELLTradeMsgColorSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.SELLTradeMsgColor, Constants.General.SELLTradeMsgColor)
 
             '******************** FONT AND COLOR ******************
 
 
             '****************** MBP **************
 
-            gstrMBPBuyFOREColorSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.MBPBuyFOREColor, Constants.General.MBPBUYColor)
-            gstrMBPSellFOREColorSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.MBPSellFOREColor, Constants.General.MBPSELLColor)
-            gstrMBPBuyBackGroundColorSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.MBPBuyBackGroundColor, Constants.General.MBPBUYBackGroundColor)
-            gstrMBPSellBackGroundColorSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.MBPSellBackGroundColor, Constants.General.MBPSELLBackGroundColor)
+            gstrMBPBuyFOREColorSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.MBPBuyFOREColor, Constants.General.MBPBUYColor)
+            gstrMBPSellFOREColorSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.MBPSellFOREColor, Constants.General.MBPSELLColor)
+            gstrMBPBuyBackGroundColorSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.MBPBuyBackGroundColor, Constants.General.MBPBUYBackGroundColor)
+            gstrMBPSellBackGroundColorSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.MBPSellBackGroundColor, Constants.General.MBPSELLBackGroundColor)
 
-            Globals.ZALVITROBackColor = UserSettings.GetValueFromKey(퀎큸, UserSettings.ConsolidatedMBPBSEBackColor, Constants.General.ConsolidatedMBPBSEBackColor)
-            Globals.NSEBackColor = UserSettings.GetValueFromKey(퀎큸, UserSettings.ConsolidatedMBPNSEBackColor, Constants.General.ConsolidatedMBPNSEBackColor)
-            Globals.ZALVITROForeColor = UserSettings.GetValueFromKey(퀎큸, UserSettings.ConsolidatedMBPBSEForeColor, Constants.General.ConsolidatedMBPBSEForeColor)
-            Globals.NSEForeColor = UserSettings.GetValueFromKey(퀎큸, UserSettings.ConsolidatedMBPNSEForeColor, Constants.General.ConsolidatedMBPNSEForeColor)
+            Globals.ZALVITROBackColor = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.ConsolidatedMBPBSEBackColor, Constants.General.ConsolidatedMBPBSEBackColor)
+            Globals.NSEBackColor = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.ConsolidatedMBPNSEBackColor, Constants.General.ConsolidatedMBPNSEBackColor)
+            Globals.ZALVITROForeColor = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.ConsolidatedMBPBSEForeColor, Constants.General.ConsolidatedMBPBSEForeColor)
+            Globals.NSEForeColor = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.ConsolidatedMBPNSEForeColor, Constants.General.ConsolidatedMBPNSEForeColor)
 
             '****************** MBP **************
 
-            gblnTimeInStatusStripDefaultSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.TimeInStatusStripDefault, True)
-            gblnDownloadClientMasterOnLoginSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.DownloadClientMasterOnLogin, True)
-            gstrTimeInStatusStripForeGroundColorSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.TimeInStatusStripForeGroundColor, 퀚큺)
-            gstrTimeInStatusStripBackGroundColorSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.TimeInStatusStripBackGroundColor, 퀚큺)
+            gblnTimeInStatusStripDefaultSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.TimeInStatusStripDefault, True)
+            gblnDownloadClientMasterOnLoginSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.DownloadClientMasterOnLogin, True)
+            gstrTimeInStatusStripForeGroundColorSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.TimeInStatusStripForeGroundColor, 퀚큺)
+            gstrTimeInStatusStripBackGroundColorSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.TimeInStatusStripBackGroundColor, 퀚큺)
             '****************** STATUS STRIP **************
 
 
-            퀔클 = UserSettings.GetValueFromKey(퀎큸, UserSettings.SetBlankBackOfficeId, False)
-            gblnUseColoredReportsSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.UseColoredReports, False)
+            퀔클 = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.SetBlankBackOfficeId, False)
+            gblnUseColoredReportsSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.UseColoredReports, False)
             ' One stored flag drives colouring in all three list implementations.
             InheritedList.InheritedList.USE_COLORS = gblnUseColoredReportsSetting
             InheritedList.InheritedVirtualListfast.USE_COLORS = gblnUseColoredReportsSetting
             FasTradeListview.ObjectListView.UseColor = gblnUseColoredReportsSetting
             '====Setting for Order Reentry 
-            퀔큸 = UserSettings.GetValueFromKey(퀎큸, UserSettings.AlwaysOpenAllInNetPos, 0)
-            퀔퀟 = UserSettings.GetValueFromKey(퀎큸, UserSettings.AlwaysOpenAllInOrdEntry, 0)
+            퀔큸 = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.AlwaysOpenAllInNetPos, 0)
+            퀔퀟 = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.AlwaysOpenAllInOrdEntry, 0)
             '====Setting for Alert
-            퀔큶 = UserSettings.GetValueFromKey(퀎큸, UserSettings.SixLakhSeriesAlert, 0)
-            퀔퀹 = UserSettings.GetValueFromKey(퀎큸, UserSettings.ScripCode5LakhPrefix, 0)
+            퀔큶 = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.SixLakhSeriesAlert, 0)
+            퀔퀹 = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.ScripCode5LakhPrefix, 0)
             '====Setting for Defaut focus in Order Entry 
-            퀔퀌 = UserSettings.GetValueFromKey(퀎큸, UserSettings.OADefFocusNo, 1)
-            퀔퀍 = UserSettings.GetValueFromKey(퀎큸, UserSettings.CloseOnSubmit, 1)
-            퀔퀦 = UserSettings.GetValueFromKey(퀎큸, UserSettings.EnableDPRCheck, 0)
-            gblnBeepOnRejectSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.BeepOnReject, 0)
-            쿾퀃 = UserSettings.GetValueFromKey(퀎큸, UserSettings.IsOrdBkOwnOnF3, 0)
-            쿾퀼 = UserSettings.GetValueFromKey(퀎큸, UserSettings.IsTrdBkOwnOnF8, 0)
-            쿾큷 = UserSettings.GetValueFromKey(퀎큸, UserSettings.IsDefProInAuction, 1)
+            퀔퀌 = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.OADefFocusNo, 1)
+            퀔퀍 = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.CloseOnSubmit, 1)
+            퀔퀦 = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.EnableDPRCheck, 0)
+            gblnBeepOnRejectSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.BeepOnReject, 0)
+            쿾퀃 = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.IsOrdBkOwnOnF3, 0)
+            쿾퀼 = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.IsTrdBkOwnOnF8, 0)
+            쿾큷 = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.IsDefProInAuction, 1)
             '====Setting for filter Timeout
-            gintFilterTimeOutSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.FilterTimeOutSetting, 200)
-            쿾큀 = UserSettings.GetValueFromKey(퀎큸, UserSettings.IsOrderQtyBlnkOnOpen, 0)
-            쿾퀑 = UserSettings.GetValueFromKey(퀎큸, UserSettings.IsDisableSymInOrdEntry, 1)
-            gstrListViewFontSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.ListViewColor, 퀚큺)
-            퀔큱 = UserSettings.GetValueFromKey(퀎큸, UserSettings.RetainLastOrdDetailsOnSubmit, 0)
+            gintFilterTimeOutSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.FilterTimeOutSetting, 200)
+            쿾큀 = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.IsOrderQtyBlnkOnOpen, 0)
+            쿾퀑 = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.IsDisableSymInOrdEntry, 1)
+            gstrListViewFontSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.ListViewColor, 퀚큺)
+            퀔큱 = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.RetainLastOrdDetailsOnSubmit, 0)
             ' ''=========================================================================
             If String.IsNullOrWhiteSpace(gstrListViewFontSetting) = False Then
                 ' The value is read as "font name,size,style code", for example "Arial,9,1" gives
@@ -207,70 +207,70 @@ Partial Module 퀭
             ' ''===============================================================================
 
             '==== Freeze KeyBooks
-            gblnFreezeOrderKeyBooksSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.FreezeOrderKeyBooks, True)
-            gblnFreezeTradeKeyBooksSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.FreezeTradeKeyBooks, True)
-            gblnFreezeNetPtnKeyBooksSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.FreezeNetPtnKeyBooks, True)
-            gblnFreezeKeyBooksSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.FreezeKeyBooks, True)
-            gblnFocusMWfrmBksSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.FocusMWfrmBks, True)
-            gblnShowSquareOffInNetPositionSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.ShowSquareOffInNetPosition, False)
-            gblnShowCancelAllInOrderBookSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.ShowCancelAllInOrderBook, True)
+            gblnFreezeOrderKeyBooksSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.FreezeOrderKeyBooks, True)
+            gblnFreezeTradeKeyBooksSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.FreezeTradeKeyBooks, True)
+            gblnFreezeNetPtnKeyBooksSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.FreezeNetPtnKeyBooks, True)
+            gblnFreezeKeyBooksSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.FreezeKeyBooks, True)
+            gblnFocusMWfrmBksSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.FocusMWfrmBks, True)
+            gblnShowSquareOffInNetPositionSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.ShowSquareOffInNetPosition, False)
+            gblnShowCancelAllInOrderBookSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.ShowCancelAllInOrderBook, True)
             '====
             '==== MultiLeg Markect Watch
 
-            frmMultiLegMW_1.SHOW_HEADER = UserSettings.GetValueFromKey(퀎큸, UserSettings.ShowHeader, True)
-            frmMultiLegMW_1.SHOW_TITLE_BAR = UserSettings.GetValueFromKey(퀎큸, UserSettings.ShowTitleBar, True)
+            frmMultiLegMW_1.SHOW_HEADER = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.ShowHeader, True)
+            frmMultiLegMW_1.SHOW_TITLE_BAR = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.ShowTitleBar, True)
             '====
             '==== FOE (FastTrack Order Entry)
 
-            gblnFastOrderEntrySetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.FastOrderEntry, False)
-            gblnBeepOnTradeSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.BeepOnTrade, False)
-            gblnDownloadTradesOnQuerySetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.DownloadTradesOnQuery, False)
+            gblnFastOrderEntrySetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.FastOrderEntry, False)
+            gblnBeepOnTradeSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.BeepOnTrade, False)
+            gblnDownloadTradesOnQuerySetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.DownloadTradesOnQuery, False)
             '====
 
 
-            gblnRowSelectionChangeOnARSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.RowSelectionChangeOnAR, True)
-            gblnDefaultOpenSearchPanelInBooksSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.DefaultOpenSearchPanelInBooks, False)
-            gblnBeepOnOrderSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.BeepOnOrder, False)
-            gblnBeepOnTriggerSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.BeepOnTrigger, False)
+            gblnRowSelectionChangeOnARSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.RowSelectionChangeOnAR, True)
+            gblnDefaultOpenSearchPanelInBooksSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.DefaultOpenSearchPanelInBooks, False)
+            gblnBeepOnOrderSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.BeepOnOrder, False)
+            gblnBeepOnTriggerSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.BeepOnTrigger, False)
             ' The market-by-price form reads these as shared settings, so they apply to every
             ' window opened afterwards.
-            frmMarketByPrice.ShowConciseMBP = UserSettings.GetValueFromKey(퀎큸, UserSettings.MBPConcise, False)
+            frmMarketByPrice.ShowConciseMBP = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.MBPConcise, False)
             ' The same HideGridLines key is applied to all three depth forms, so they stay
             ' consistent.
-            frmMarketByPrice.HideGridLines = UserSettings.GetValueFromKey(퀎큸, UserSettings.MBPHideGridLines, False)
-            frmAuctionMBP.HideGridLines = UserSettings.GetValueFromKey(퀎큸, UserSettings.MBPHideGridLines, False)
-            frmBSEEGRAuctionMBP.HideGridLines = UserSettings.GetValueFromKey(퀎큸, UserSettings.MBPHideGridLines, False)
+            frmMarketByPrice.HideGridLines = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.MBPHideGridLines, False)
+            frmAuctionMBP.HideGridLines = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.MBPHideGridLines, False)
+            frmBSEEGRAuctionMBP.HideGridLines = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.MBPHideGridLines, False)
 
             'Ticker Settings
-            TradeTickerSettings.ShowTradeTicker = UserSettings.GetValueFromKey(퀎큸, UserSettings.ShowTradeTicker, False)
+            TradeTickerSettings.ShowTradeTicker = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.ShowTradeTicker, False)
             ' A single ticker panel is used when no value is stored.
-            TradeTickerSettings.NoOfPanels = UserSettings.GetValueFromKey(퀎큸, UserSettings.TradeTickerNoOfPanels, 1)
+            TradeTickerSettings.NoOfPanels = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.TradeTickerNoOfPanels, 1)
             ' Colours are stored as ARGB integers in string form. Color.Blue.ToArgb gives
             ' "-16776961".
-            TradeTickerSettings.BuyColor = UserSettings.GetValueFromKey(퀎큸, UserSettings.TradeTickerBuyColor, Drawing.Color.Blue.ToArgb.ToString)
+            TradeTickerSettings.BuyColor = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.TradeTickerBuyColor, Drawing.Color.Blue.ToArgb.ToString)
             ' Color.Red.ToArgb gives "-65536".
-            TradeTickerSettings.SellColor = UserSettings.GetValueFromKey(퀎큸, UserSettings.TradeTickerSellColor, Drawing.Color.Red.ToArgb.ToString)
-            퀚쿿.퀛().Visible = TradeTickerSettings.ShowTradeTicker
-            퀚쿿.퀎().Visible = Not TradeTickerSettings.ShowTradeTicker
+            TradeTickerSettings.SellColor = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.TradeTickerSellColor, Drawing.Color.Red.ToArgb.ToString)
+            gobjMDIWindow.퀛().Visible = TradeTickerSettings.ShowTradeTicker
+            gobjMDIWindow.퀎().Visible = Not TradeTickerSettings.ShowTradeTicker
             ' The multi-leg market watch takes its symbol colouring from this shared setting.
-            MultiLegMW.MWRef.ShowSymbolColor = UserSettings.GetValueFromKey(퀎큸, UserSettings.ShowSymbolColor, False)
+            MultiLegMW.MWRef.ShowSymbolColor = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.ShowSymbolColor, False)
 
             '''''''
-            퀔큰 = UserSettings.GetValueFromKey(퀎큸, UserSettings.DefaultIndices, 퀿큺)
+            퀔큰 = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.DefaultIndices, 퀿큺)
 
-            gblnResizeMainWindowSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.ResizeMainWindow, False)
+            gblnResizeMainWindowSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.ResizeMainWindow, False)
 
-            gblnAutoShowExchangeTimeSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.AutoShowExchangeTime, False)
-            gblnDisableNetposRefreshOnMenuClkSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.DisableNetposRefreshOnMenuClk, False)
+            gblnAutoShowExchangeTimeSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.AutoShowExchangeTime, False)
+            gblnDisableNetposRefreshOnMenuClkSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.DisableNetposRefreshOnMenuClk, False)
 
-            gstrDefaultKeymapSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.DefaultKeymap, 퀩())
-            gintAvgPrcDecSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.AvgPrcDec, 2)
-            gblnOpenWindowsInTabSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.OpenWindowsInTab, True)
+            gstrDefaultKeymapSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.DefaultKeymap, 퀩())
+            gintAvgPrcDecSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.AvgPrcDec, 2)
+            gblnOpenWindowsInTabSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.OpenWindowsInTab, True)
             ' Tab-opening is also published to the GUI library, which reads its own copy of the
             ' flag.
             GUI.Constants.gblnOpenInTab = gblnOpenWindowsInTabSetting
-            gblnOpenWindowsInLoginSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.OpenWindowsInLogin, False)
-            gblnShowAddScripControlSetting = UserSettings.GetValueFromKey(퀎큸, UserSettings.ShowAddScripControl, True)
+            gblnOpenWindowsInLoginSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.OpenWindowsInLogin, False)
+            gblnShowAddScripControlSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.ShowAddScripControl, True)
             ' Set before the layout is loaded so FormDetails knows whether to persist window
             ' positions.
             FormDetails.SaveWindowsLocationAndSize = gblnSaveWindowLocationAndStateSetting
@@ -278,14 +278,14 @@ Partial Module 퀭
             ' The window-layout table is opened and read only when saving window location and
             ' state is enabled.
             If gblnSaveWindowLocationAndStateSetting Then
-                UserWindowSettings.OpenTable(퀎큸, 쿾큯.UserId)
+                UserWindowSettings.OpenTable(gobjUserSettingsSQLiteConn, gobjSessionLoginDetails.UserId)
                 ' A layout list that already holds entries is kept, so calling this again does not
                 ' reload it from the table.
                 If FormDetails.WindowsLocationAndSize Is Nothing OrElse
                     FormDetails.WindowsLocationAndSize.Count = 0 Then
                     ' When the layout list is missing or empty, it is loaded from the table for
                     ' this user.
-                    FormDetails.WindowsLocationAndSize = UserWindowSettings.GetWindowsLocationAndSize(퀎큸, 쿾큯.UserId)
+                    FormDetails.WindowsLocationAndSize = UserWindowSettings.GetWindowsLocationAndSize(gobjUserSettingsSQLiteConn, gobjSessionLoginDetails.UserId)
                 End If
             Else : FormDetails.WindowsLocationAndSize = Nothing
             End If

@@ -10,7 +10,7 @@ Namespace 큕
 Partial Friend Module 퀭
 
 #Region "Connection settings of the session"
-    Public 쿾퀄 As Utilities.UtilitiesHelper.UtilityConnParameters
+    Public gobjSessionConnParameters As Utilities.UtilitiesHelper.UtilityConnParameters
     Public 쿾퀥 As String = "LAN"
     Public 퀎큟 As Boolean
     Public 퀎큥 As String
@@ -28,7 +28,7 @@ Partial Friend Module 퀭
     Public 쿾퀞 As Boolean
     Public 쿾쿿 As Boolean
     Public 퀎퀖 As Boolean
-    Public 퀎퀻 As HTTPRequestHelper.HTTPHelper
+    Public gobjSessionHTTPHelper As HTTPRequestHelper.HTTPHelper
     Public 퀿큶 As String
     Public 퀿큠 As String
     Public 퀿퀆 As String
@@ -87,9 +87,9 @@ Partial Friend Module 퀭
 #End Region
 
 #Region "Windows, tickers and connections the module keeps"
-    Public 쿾퀻 As frmScripAdd
-    Public 쿾큟 As frmScripAddNew
-    Public 퀎큊 As frmIndices
+    Public gobjScripAddForm As frmScripAdd
+    Public gobjScripAddNewForm As frmScripAddNew
+    Public gobjIndicesForm As frmIndices
     Public 쿾큑 As UserAlertsController
     Public 쿾퀩 As ObjectModel.ObservableCollection(Of UserAlertHitNotification)
     Public 퀚큢 As Crownwood.Magic.Docking.WindowContent

@@ -122,7 +122,7 @@ Namespace 큕
                 ' appended whole to the pending output.
                 If fields(1) = Constants.General.EX_ZALVITRO_VALUE AndAlso (fields(2) = Constants.General.MKT_EQUITY_VALUE OrElse fields(2) = Constants.General.MKT_DERIVATIVE_VALUE OrElse fields(2) = Constants.General.MKT_CURRENCY_VALUE OrElse fields(2) = Constants.General.MKT_COMMODITIES_VALUE) Then
 
-                    script = 쿾퀸.GetScript(CInt(fields(1)), CLng(fields(0)), CInt(fields(2)))
+                    script = gobjSessionScript.GetScript(CInt(fields(1)), CLng(fields(0)), CInt(fields(2)))
 
                     ' A missing script still yields a resolved entry: "0" followed by the
                     ' terminator appended below.
@@ -140,14 +140,14 @@ Namespace 큕
                             ' appended stays, and the terminator below is still added.
                             Try
                                 If CType(script, Utilities.ContractBase).IsSpreadContract Then
-                                    If 쿾퀸.gobjSpreadScripIDTokenMap IsNot Nothing AndAlso 쿾퀸.gobjSpreadScripIDTokenMap.Item(CStr(script.ExchangeId) & fn.퀈퀾() & CStr(script.MarketId)) IsNot Nothing Then
+                                    If gobjSessionScript.gobjSpreadScripIDTokenMap IsNot Nothing AndAlso gobjSessionScript.gobjSpreadScripIDTokenMap.Item(CStr(script.ExchangeId) & fn.퀈퀾() & CStr(script.MarketId)) IsNot Nothing Then
 
                                         Dim token As Int64
 
                                         ' When the token is not in the inner map, token keeps its
                                         ' default of 0 and 0 is sent.
-                                        If 쿾퀸.gobjSpreadScripIDTokenMap.Item(CStr(script.ExchangeId) & fn.퀈퀾() & CStr(script.MarketId)).ContainsKey(script.Token) Then
-                                            token = 쿾퀸.gobjSpreadScripIDTokenMap.Item(CStr(script.ExchangeId) & fn.퀈퀾() & CStr(script.MarketId)).Item(script.Token)
+                                        If gobjSessionScript.gobjSpreadScripIDTokenMap.Item(CStr(script.ExchangeId) & fn.퀈퀾() & CStr(script.MarketId)).ContainsKey(script.Token) Then
+                                            token = gobjSessionScript.gobjSpreadScripIDTokenMap.Item(CStr(script.ExchangeId) & fn.퀈퀾() & CStr(script.MarketId)).Item(script.Token)
                                         End If
 
                                         o.Append(m)
@@ -236,7 +236,7 @@ Namespace 큕
             m.Append(fn.퀈퀋())
             m.Append(n(0))
             m.Append(fn.퀈퀋())
-            m.Append(쿾큇.GetExchangeString(n(1)))
+            m.Append(gobjSessionEMS.GetExchangeString(n(1)))
             m.Append(fn.퀈퀋())
             Return m.ToString
         End Function
@@ -250,7 +250,7 @@ Namespace 큕
             o.Append(fn.퀈퀋())
             o.Append(n)
             o.Append(fn.퀈퀋())
-            o.Append(쿾큇.GetExchangeString(e))
+            o.Append(gobjSessionEMS.GetExchangeString(e))
             o.Append(fn.퀈퀋())
             Return o.ToString
         End Function
@@ -264,7 +264,7 @@ Namespace 큕
             Dim n() As String = e.Split(CChar("|"))
             m.Append(n(2))
             m.Append(fn.퀈퀾())
-            m.Append(쿾큇.GetExchangeId(n(4)))
+            m.Append(gobjSessionEMS.GetExchangeId(n(4)))
             m.Append(fn.퀈퀾())
             m.Append(n(0))
             Return m.ToString
@@ -512,7 +512,7 @@ Namespace 큕
             Dim result As StringBuilder = New StringBuilder
             ' The lookup sits outside the Try, so a non-numeric exchange, token or market id
             ' throws to the caller instead of being logged.
-            Dim objScrip As Utilities.IScript = 쿾퀸.GetScript(CInt(e.getField(0, QueryStringParser.messageFields.EXCHANGE)), CType(e.getField(0, QueryStringParser.messageFields.TOKEN), Int64), CInt(e.getField(0, QueryStringParser.messageFields.MARKET_ID)))
+            Dim objScrip As Utilities.IScript = gobjSessionScript.GetScript(CInt(e.getField(0, QueryStringParser.messageFields.EXCHANGE)), CType(e.getField(0, QueryStringParser.messageFields.TOKEN), Int64), CInt(e.getField(0, QueryStringParser.messageFields.MARKET_ID)))
 
             Try
                 Dim intLoop As Integer

@@ -4,18 +4,18 @@ Imports Infrastructure
 
 Namespace 큕
 Partial Friend Module 퀭
-    Public 쿾큇 As Utilities.UtilitiesHelper.UtilityEMS
-    Public 쿾큍 As Utilities.UtilitiesHelper.UtilityScritSql
+    Public gobjSessionEMS As Utilities.UtilitiesHelper.UtilityEMS
+    Public gobjSessionScriptSql As Utilities.UtilitiesHelper.UtilityScritSql
 
-    Public 쿾퀸 As Utilities.UtilitiesHelper.UtilityScript
+    Public gobjSessionScript As Utilities.UtilitiesHelper.UtilityScript
     Public 쿾퀺 As Boolean
     Public 퀚퀍 As SqlClient.SqlConnection
     Public 퀚퀚 As SqlClient.SqlConnection
-    Public 퀚쿿 As frmMDI
+    Public gobjMDIWindow As frmMDI
     Public 퀎퀯 As Finisar.SQLite.SQLiteConnection
     Public 퀎퀌 As Boolean
     Public 퀎퀍 As Boolean
-    Public 퀎퀱 As DataForStocks.GetDataForStocks
+    Public gobjDataForStocks As DataForStocks.GetDataForStocks
     Public 퀿퀗, 퀿큂, 퀿퀧, 퀿큖 As String()
     Public 퀿퀁 As String()
 
@@ -38,7 +38,7 @@ Partial Friend Module 퀭
         ' Expiry dates are set only for a valid exchange. Errors are logged and the control keeps
         ' its old list.
         Try
-            If 쿾큇.IsValidExchange(쿾큇.GetExchangeId(gstrDefaultMarketSetting)) Then ctlSearch.ExpiryDates = 쿾퀸.FetchScriptExpiryDates(쿾큇.GetExchangeId(gstrDefaultMarketSetting), 퀈())
+            If gobjSessionEMS.IsValidExchange(gobjSessionEMS.GetExchangeId(gstrDefaultMarketSetting)) Then ctlSearch.ExpiryDates = gobjSessionScript.FetchScriptExpiryDates(gobjSessionEMS.GetExchangeId(gstrDefaultMarketSetting), 퀈())
         Catch ex As Exception
             Logger.WriteLog(큪퀅() & ex.Message)
         End Try
@@ -67,7 +67,7 @@ Partial Friend Module 퀭
         Dim strikePrice As String
         Dim symbol As String = selector.Symbol
         strikePrice = Utilities.UtilitiesHelper.UtilityScript.GetActualStrikePrice(selector.DisplayStrikePrice, selector.MarketId)
-        Return 쿾퀸.ValidateScript(selector.ExchangeId, selector.MarketId, selector.InstrumentName, 쿾퀸.GetLongExpiryDateForScript(selector.ExchangeId, selector.ExpiryDate, selector.MarketId), strikePrice, selector.OptionType, symbol)
+        Return gobjSessionScript.ValidateScript(selector.ExchangeId, selector.MarketId, selector.InstrumentName, gobjSessionScript.GetLongExpiryDateForScript(selector.ExchangeId, selector.ExpiryDate, selector.MarketId), strikePrice, selector.OptionType, symbol)
     End Function
     ''' <summary>
     ''' Unlike the overload above, the passed marketId replaces selector.MarketId for the strike,
@@ -77,7 +77,7 @@ Partial Friend Module 퀭
         Dim strikePrice As String
         Dim symbol As String = selector.Symbol
         strikePrice = Utilities.UtilitiesHelper.UtilityScript.GetActualStrikePrice(selector.DisplayStrikePrice, marketId)
-        Return 쿾퀸.ValidateScript(selector.ExchangeId, marketId, selector.InstrumentName, 쿾퀸.GetLongExpiryDateForScript(selector.ExchangeId, selector.ExpiryDate, marketId), strikePrice, selector.OptionType, symbol)
+        Return gobjSessionScript.ValidateScript(selector.ExchangeId, marketId, selector.InstrumentName, gobjSessionScript.GetLongExpiryDateForScript(selector.ExchangeId, selector.ExpiryDate, marketId), strikePrice, selector.OptionType, symbol)
     End Function
 
 
@@ -89,14 +89,14 @@ Partial Friend Module 퀭
         Dim strikePrice As String
         Dim symbol As String = selector.Symbol
         strikePrice = Utilities.UtilitiesHelper.UtilityScript.GetActualStrikePrice(selector.DisplayStrikePrice, selector.MarketId)
-        Return 쿾퀸.ValidateScript(selector.ExchangeId, selector.MarketId, selector.InstrumentName, 쿾퀸.GetLongExpiryDateForScript(selector.ExchangeId, selector.ExpiryDate, selector.MarketId), strikePrice, selector.OptionType, symbol)
+        Return gobjSessionScript.ValidateScript(selector.ExchangeId, selector.MarketId, selector.InstrumentName, gobjSessionScript.GetLongExpiryDateForScript(selector.ExchangeId, selector.ExpiryDate, selector.MarketId), strikePrice, selector.OptionType, symbol)
     End Function
     Public Function 큕(ByVal selector As ContractSelector.ContractSelector, ByVal exchangeId As Integer, ByVal marketId As Integer) As Boolean
         Dim strikePrice As String = Utilities.UtilitiesHelper.UtilityScript.GetActualStrikePrice(selector.DisplayStrikePrice, selector.MarketId)
-        Return 쿾퀸.ValidateScript(selector.ExchangeId, selector.MarketId, selector.InstrumentName, 쿾퀸.GetLongExpiryDateForScript(selector.ExchangeId, selector.ExpiryDate, selector.MarketId), strikePrice, selector.OptionType, selector.Symbol)
+        Return gobjSessionScript.ValidateScript(selector.ExchangeId, selector.MarketId, selector.InstrumentName, gobjSessionScript.GetLongExpiryDateForScript(selector.ExchangeId, selector.ExpiryDate, selector.MarketId), strikePrice, selector.OptionType, selector.Symbol)
     End Function
     Public Function 큕(selector As ContractSelector.REPOContractSelector, exchangeId As Integer, marketId As Integer) As Boolean
-        Return 쿾퀸.ValidateRepoScript(selector.ExchangeId, selector.MarketId, selector.SecurityType, selector.Symbol, selector.SettlementType, selector.RepoType, selector.RepoTenure, selector.GetIntMaturityDate)
+        Return gobjSessionScript.ValidateRepoScript(selector.ExchangeId, selector.MarketId, selector.SecurityType, selector.Symbol, selector.SettlementType, selector.RepoType, selector.RepoTenure, selector.GetIntMaturityDate)
     End Function
     ''' <summary>
     ''' exchangeId is used only to resolve the long expiry date. The lookup itself uses
@@ -104,12 +104,12 @@ Partial Friend Module 퀭
     ''' </summary>
     Public Function 큕(ByVal selector As ContractSelector.SLBContractSelector, ByVal exchangeId As Integer) As Utilities.ContractBase
         Dim strikePrice As String = Utilities.UtilitiesHelper.UtilityScript.GetActualStrikePrice(selector.DisplayStrikePrice, selector.MarketId)
-        Return 쿾퀸.GetScript(selector.ExchangeId, selector.MarketId, selector.Symbol, selector.InstrumentName, 쿾퀸.GetLongExpiryDateForScript(exchangeId, selector.ExpiryDate, selector.MarketId), strikePrice, selector.OptionType)
+        Return gobjSessionScript.GetScript(selector.ExchangeId, selector.MarketId, selector.Symbol, selector.InstrumentName, gobjSessionScript.GetLongExpiryDateForScript(exchangeId, selector.ExpiryDate, selector.MarketId), strikePrice, selector.OptionType)
     End Function
     Public Function 큕(ByVal selector As ContractSelector.ContractSelectorNew, ByVal exchangeId As Integer) As Utilities.ContractBase
         Dim strikePrice As String
         strikePrice = Utilities.UtilitiesHelper.UtilityScript.GetActualStrikePrice(selector.DisplayStrikePrice, selector.MarketId)
-        Return 쿾퀸.GetScript(selector.ExchangeId, selector.MarketId, selector.Symbol, selector.InstrumentName, 쿾퀸.GetLongExpiryDateForScript(exchangeId, selector.ExpiryDate, selector.MarketId), strikePrice, selector.OptionType)
+        Return gobjSessionScript.GetScript(selector.ExchangeId, selector.MarketId, selector.Symbol, selector.InstrumentName, gobjSessionScript.GetLongExpiryDateForScript(exchangeId, selector.ExpiryDate, selector.MarketId), strikePrice, selector.OptionType)
     End Function
     ''' <summary>
     ''' The passed marketId overrides selector.MarketId throughout the lookup.
@@ -117,15 +117,15 @@ Partial Friend Module 퀭
     Public Function 퀘(selector As ContractSelector.ContractSelectorNew, exchangeId As Integer, marketId As Integer) As Utilities.ContractBase
         Dim strikePrice As String
         strikePrice = Utilities.UtilitiesHelper.UtilityScript.GetActualStrikePrice(selector.DisplayStrikePrice, marketId)
-        Return 쿾퀸.GetScript(selector.ExchangeId, marketId, selector.Symbol, selector.InstrumentName, 쿾퀸.GetLongExpiryDateForScript(exchangeId, selector.ExpiryDate, marketId), strikePrice, selector.OptionType)
+        Return gobjSessionScript.GetScript(selector.ExchangeId, marketId, selector.Symbol, selector.InstrumentName, gobjSessionScript.GetLongExpiryDateForScript(exchangeId, selector.ExpiryDate, marketId), strikePrice, selector.OptionType)
     End Function
     Public Function 큕(ByVal selector As ContractSelector.ContractSelector, ByVal exchangeId As Integer) As Utilities.ContractBase
         Dim strikePrice As String
         strikePrice = Utilities.UtilitiesHelper.UtilityScript.GetActualStrikePrice(selector.DisplayStrikePrice, selector.MarketId)
-        Return 쿾퀸.GetScript(selector.ExchangeId, selector.MarketId, selector.Symbol, selector.InstrumentName, 쿾퀸.GetLongExpiryDateForScript(exchangeId, selector.ExpiryDate, selector.MarketId), strikePrice, selector.OptionType)
+        Return gobjSessionScript.GetScript(selector.ExchangeId, selector.MarketId, selector.Symbol, selector.InstrumentName, gobjSessionScript.GetLongExpiryDateForScript(exchangeId, selector.ExpiryDate, selector.MarketId), strikePrice, selector.OptionType)
     End Function
     Public Function 큕(ByVal selector As ContractSelector.REPOContractSelector, ByVal exchangeId As Integer) As Utilities.ContractBase
-        Return 쿾퀸.GetRepoScript(selector.ExchangeId, selector.MarketId, selector.SecurityType, selector.Symbol, selector.SettlementType, selector.RepoType, selector.RepoTenure, selector.GetIntMaturityDate)
+        Return gobjSessionScript.GetRepoScript(selector.ExchangeId, selector.MarketId, selector.SecurityType, selector.Symbol, selector.SettlementType, selector.RepoType, selector.RepoTenure, selector.GetIntMaturityDate)
     End Function
 
     ''' <summary>
@@ -135,15 +135,15 @@ Partial Friend Module 퀭
     Public Function 큕(ByVal exchangeId As Integer, ByVal marketId As Integer, ByVal symbol As String, ByVal series As String, ByVal instrumentName As String, ByVal expiryDate As String, ByVal strikePrice As String, ByVal optionType As String) As Utilities.IScript
         If marketId = MKT_EQUITY_VALUE Then
             If 퀎퀍 OrElse 퀎퀌 Then
-                Return 쿾큍.GetScript(exchangeId, marketId, symbol, series)
+                Return gobjSessionScriptSql.GetScript(exchangeId, marketId, symbol, series)
             Else
-                Return 쿾퀸.GetScript(exchangeId, marketId, symbol, series)
+                Return gobjSessionScript.GetScript(exchangeId, marketId, symbol, series)
             End If
         Else
             If 퀎퀍 OrElse 퀎퀌 Then
-                Return 쿾큍.GetScript(exchangeId, marketId, symbol, instrumentName, expiryDate, strikePrice, optionType)
+                Return gobjSessionScriptSql.GetScript(exchangeId, marketId, symbol, instrumentName, expiryDate, strikePrice, optionType)
             Else
-                Return 쿾퀸.GetScript(exchangeId, marketId, symbol, instrumentName, expiryDate, strikePrice, optionType)
+                Return gobjSessionScript.GetScript(exchangeId, marketId, symbol, instrumentName, expiryDate, strikePrice, optionType)
             End If
         End If
     End Function
@@ -242,15 +242,15 @@ Partial Friend Module 퀭
     Public Function 큜() As Boolean
         If 쿾퀺 Then Return False
         Try
-            If 쿾퀸 Is Nothing Then
-                쿾퀸 = Utilities.UtilitiesHelper.UtilityScript.GetInstance
+            If gobjSessionScript Is Nothing Then
+                gobjSessionScript = Utilities.UtilitiesHelper.UtilityScript.GetInstance
 
-                If Not 퀎퀱 Is Nothing Then 퀎퀱.SecureServletList = 쿾퀸.SecureServlets
+                If Not gobjDataForStocks Is Nothing Then gobjDataForStocks.SecureServletList = gobjSessionScript.SecureServlets
 
                 퀰()
 
             Else
-                Dim mres As Boolean = 쿾퀸.ConnectMasters()
+                Dim mres As Boolean = gobjSessionScript.ConnectMasters()
 
                 If Utilities.UtilitiesHelper.UtilityScript.MastersConnection IsNot Nothing AndAlso Utilities.UtilitiesHelper.UtilityScript.MastersConnection.State <> ConnectionState.Open Then Utilities.UtilitiesHelper.UtilityScript.MastersConnection.Open()
                 퀰()
@@ -271,25 +271,25 @@ Partial Friend Module 퀭
     Public Sub 퀰()
         Try
             'Initialize the Collections Method
-            쿾퀸.InitializeCollections()
-            If 퀎퀍 OrElse 퀎퀌 Then 쿾큍.InitializeCollections()
-            If Not 쿾큇 Is Nothing Then
-                쿾퀸.DTEXMKTINSTNMwise = New System.Data.DataSet()
-                For i As Integer = 0 To 쿾큇.ValidExhangeIDs.Length - 1
-                    For j As Integer = 0 To 쿾큇.MARKETS.Length - 1
+            gobjSessionScript.InitializeCollections()
+            If 퀎퀍 OrElse 퀎퀌 Then gobjSessionScriptSql.InitializeCollections()
+            If Not gobjSessionEMS Is Nothing Then
+                gobjSessionScript.DTEXMKTINSTNMwise = New System.Data.DataSet()
+                For i As Integer = 0 To gobjSessionEMS.ValidExhangeIDs.Length - 1
+                    For j As Integer = 0 To gobjSessionEMS.MARKETS.Length - 1
                         ' A zero market id marks an unused slot for that exchange.
-                        If 쿾큇.ValidMarketIDs(i, j) <> 0 Then
+                        If gobjSessionEMS.ValidMarketIDs(i, j) <> 0 Then
                             Try
-                                If 퀎퀍 OrElse 퀎퀌 Then 쿾큍.Initialize(쿾큇.ValidExhangeIDs(i), 쿾큇.ValidMarketIDs(i, j))
-                                쿾퀸.Initialize(쿾큇.ValidExhangeIDs(i), 쿾큇.ValidMarketIDs(i, j))
+                                If 퀎퀍 OrElse 퀎퀌 Then gobjSessionScriptSql.Initialize(gobjSessionEMS.ValidExhangeIDs(i), gobjSessionEMS.ValidMarketIDs(i, j))
+                                gobjSessionScript.Initialize(gobjSessionEMS.ValidExhangeIDs(i), gobjSessionEMS.ValidMarketIDs(i, j))
                             Catch
                             End Try
                         End If
                     Next
                 Next
 
-                쿾퀸.Initialize(2, 200)
-                쿾퀸.Initialize(2, 400)
+                gobjSessionScript.Initialize(2, 200)
+                gobjSessionScript.Initialize(2, 400)
 
 
 
@@ -311,10 +311,10 @@ Partial Friend Module 퀭
     ''' </summary>
     Private Sub 큊()
         Try
-            퀿퀗 = 쿾퀸.GetScriptSymbols(EX_ZALVITRO_VALUE, MKT_EQUITY_VALUE, 퀈, 퀈, False)
-            퀿퀧 = 쿾퀸.GetScriptCompanyName(EX_ZALVITRO_VALUE, MKT_EQUITY_VALUE, 퀈)
-            퀿큂 = 쿾퀸.GetScriptSymbols(EX_NSE_VALUE, MKT_EQUITY_VALUE, 퀈, 퀈, False)
-            퀿큖 = 쿾퀸.GetScriptCompanyName(EX_NSE_VALUE, MKT_EQUITY_VALUE, 퀈)
+            퀿퀗 = gobjSessionScript.GetScriptSymbols(EX_ZALVITRO_VALUE, MKT_EQUITY_VALUE, 퀈, 퀈, False)
+            퀿퀧 = gobjSessionScript.GetScriptCompanyName(EX_ZALVITRO_VALUE, MKT_EQUITY_VALUE, 퀈)
+            퀿큂 = gobjSessionScript.GetScriptSymbols(EX_NSE_VALUE, MKT_EQUITY_VALUE, 퀈, 퀈, False)
+            퀿큖 = gobjSessionScript.GetScriptCompanyName(EX_NSE_VALUE, MKT_EQUITY_VALUE, 퀈)
 
             '117796 - When running the BUY/SELL control , 
             'all companies column does not contain any data instead of random entry its blank.
@@ -329,7 +329,7 @@ Partial Friend Module 퀭
             Search.frmSearchContracts.ZALVITRO_EQ_CompanyNames = 퀿퀧
             Search.frmSearchContracts.NSE_EQ_CompanyNames = 퀿큖
 
-            퀿퀁 = 쿾퀸.GetScriptSymbols(EX_ZALVITRO_VALUE, MKT_EGR_VALUE, 퀈, 퀈, False)
+            퀿퀁 = gobjSessionScript.GetScriptSymbols(EX_ZALVITRO_VALUE, MKT_EGR_VALUE, 퀈, 퀈, False)
 
         Catch e As Exception
             Logger.WriteLog(퀽퀈() & e.Message)
@@ -345,13 +345,13 @@ Partial Friend Module 퀭
     Public Function 큰() As Boolean
         If 쿾퀺 Then Return False
         Try
-            If 쿾큍 Is Nothing Then
-                쿾큍 = Utilities.UtilitiesHelper.UtilityScritSql.GetInstance
-                OrderEntry.BuySellCashControl.SymbolEquityZalvitro = 쿾큍.GetScriptSymbols(EX_ZALVITRO_VALUE, MKT_EQUITY_VALUE, 퀈, 퀈, False)
-                OrderEntry.BuySellCashControl.SymbolEquityNse = 쿾큍.GetScriptSymbols(EX_NSE_VALUE, MKT_EQUITY_VALUE, 퀈, 퀈, False)
-                If Not 퀎퀱 Is Nothing Then 퀎퀱.SecureServletList = 쿾큍.SecureServlets
+            If gobjSessionScriptSql Is Nothing Then
+                gobjSessionScriptSql = Utilities.UtilitiesHelper.UtilityScritSql.GetInstance
+                OrderEntry.BuySellCashControl.SymbolEquityZalvitro = gobjSessionScriptSql.GetScriptSymbols(EX_ZALVITRO_VALUE, MKT_EQUITY_VALUE, 퀈, 퀈, False)
+                OrderEntry.BuySellCashControl.SymbolEquityNse = gobjSessionScriptSql.GetScriptSymbols(EX_NSE_VALUE, MKT_EQUITY_VALUE, 퀈, 퀈, False)
+                If Not gobjDataForStocks Is Nothing Then gobjDataForStocks.SecureServletList = gobjSessionScriptSql.SecureServlets
             Else
-                Return 쿾큍.ConnectMasters()
+                Return gobjSessionScriptSql.ConnectMasters()
 
             End If
             Return True
@@ -411,7 +411,7 @@ Partial Friend Module 퀭
     ''' </summary>
     Public Function 큱() As Boolean
         Try
-            If Not 쿾퀸 Is Nothing Then 쿾퀸.DisConnectMasters()
+            If Not gobjSessionScript Is Nothing Then gobjSessionScript.DisConnectMasters()
             If Not Utilities.UtilitiesHelper.UtilityScript.MastersConnection Is Nothing AndAlso Utilities.UtilitiesHelper.UtilityScript.MastersConnection.State <> ConnectionState.Closed Then
                 Utilities.UtilitiesHelper.UtilityScript.MastersConnection.Close()
             End If
@@ -426,7 +426,7 @@ Partial Friend Module 퀭
 
     Public Function 퀟() As Boolean
         Try
-            If Not 쿾큍 Is Nothing Then 쿾큍.DisConnectMasters()
+            If Not gobjSessionScriptSql Is Nothing Then gobjSessionScriptSql.DisConnectMasters()
 
             Return True
 
@@ -638,10 +638,10 @@ Partial Friend Module 퀭
         If hWnd <> IntPtr.Zero Then
             큕(hWnd)
         Else
-            If 퀚쿿.ActiveMdiChild IsNot Nothing AndAlso 퀚쿿.ActiveMdiChild.Visible AndAlso 퀚쿿.ActiveMdiChild.Handle <> IntPtr.Zero Then
-                큕(퀚쿿.ActiveMdiChild.Handle)
+            If gobjMDIWindow.ActiveMdiChild IsNot Nothing AndAlso gobjMDIWindow.ActiveMdiChild.Visible AndAlso gobjMDIWindow.ActiveMdiChild.Handle <> IntPtr.Zero Then
+                큕(gobjMDIWindow.ActiveMdiChild.Handle)
             Else
-                큕(퀚쿿.Handle)
+                큕(gobjMDIWindow.Handle)
             End If
         End If
         Return Nothing
@@ -654,11 +654,11 @@ Partial Friend Module 퀭
     ''' </summary>
     Public Sub 퀌()
         Try
-            If 퀚쿿 IsNot Nothing Then
-                If 퀚쿿.ActiveMdiChild IsNot Nothing AndAlso 퀚쿿.ActiveMdiChild.Visible AndAlso 퀚쿿.ActiveMdiChild.Handle <> IntPtr.Zero Then
-                    퀫(퀚쿿.ActiveMdiChild.Handle)
+            If gobjMDIWindow IsNot Nothing Then
+                If gobjMDIWindow.ActiveMdiChild IsNot Nothing AndAlso gobjMDIWindow.ActiveMdiChild.Visible AndAlso gobjMDIWindow.ActiveMdiChild.Handle <> IntPtr.Zero Then
+                    퀫(gobjMDIWindow.ActiveMdiChild.Handle)
                 Else
-                    퀫(퀚쿿.Handle)
+                    퀫(gobjMDIWindow.Handle)
                 End If
             End If
         Catch ex As Exception

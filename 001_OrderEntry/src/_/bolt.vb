@@ -23,12 +23,12 @@ Imports KeyMaps
 Namespace 큕
 Partial Module 퀭
     ''' <summary>
-    ''' 퀚퀎 and 퀔큊 hold the shared id-0 rows. 퀚퀦 and 퀎큸 hold the logged-in user's rows.
+    ''' gobjGlobalSettingsSqlConn and gobjGlobalSettingsSQLiteConn hold the shared id-0 rows. gobjUserSettingsSqlConn and gobjUserSettingsSQLiteConn hold the logged-in user's rows.
     ''' </summary>
-    Public 퀚퀎 As System.Data.SqlClient.SqlConnection
-    Public 퀚퀦 As System.Data.SqlClient.SqlConnection
-    Public 퀔큊 As Finisar.SQLite.SQLiteConnection
-    Friend 퀎큸 As Finisar.SQLite.SQLiteConnection
+    Public gobjGlobalSettingsSqlConn As System.Data.SqlClient.SqlConnection
+    Public gobjUserSettingsSqlConn As System.Data.SqlClient.SqlConnection
+    Public gobjGlobalSettingsSQLiteConn As Finisar.SQLite.SQLiteConnection
+    Friend gobjUserSettingsSQLiteConn As Finisar.SQLite.SQLiteConnection
 
     Public gstrDefaultKeymapSetting As String
     Public gblnAutoShowExchangeTimeSetting As Boolean
@@ -274,15 +274,15 @@ Partial Module 퀭
         Return Task(Of Boolean).Factory.StartNew(AddressOf New eu().SaveUserSettings).Result
     End Function
     ''' <summary>
-    ''' Expects 쿾큯 to be set and 퀎큸 opened by the caller, since neither is checked here.
+    ''' Expects gobjSessionLoginDetails to be set and gobjUserSettingsSQLiteConn opened by the caller, since neither is checked here.
     ''' </summary>
     Public Sub 큡()
-        UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.FitToColumn, gblnFitToColumnSetting.ToString)
-        UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.FitToHeaderData, gblnFitToHeaderDataSetting.ToString)
+        UserSettings.SetValueForKey(gobjUserSettingsSQLiteConn, gobjSessionLoginDetails.UserId, UserSettings.FitToColumn, gblnFitToColumnSetting.ToString)
+        UserSettings.SetValueForKey(gobjUserSettingsSQLiteConn, gobjSessionLoginDetails.UserId, UserSettings.FitToHeaderData, gblnFitToHeaderDataSetting.ToString)
     End Sub
     Public Sub 큳()
-        UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.FitToColumnAll, gblnFitToColumnAllSetting.ToString)
-        UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.FitToHeaderDataAll, gblnFitToHeaderDataAllSetting.ToString)
+        UserSettings.SetValueForKey(gobjUserSettingsSQLiteConn, gobjSessionLoginDetails.UserId, UserSettings.FitToColumnAll, gblnFitToColumnAllSetting.ToString)
+        UserSettings.SetValueForKey(gobjUserSettingsSQLiteConn, gobjSessionLoginDetails.UserId, UserSettings.FitToHeaderDataAll, gblnFitToHeaderDataAllSetting.ToString)
     End Sub
 
     ''' <summary>
@@ -294,112 +294,112 @@ Partial Module 퀭
         Try
             ' UserId 0 is treated as no user, so these per-user saves never touch the shared id-0
             ' rows.
-            If 쿾큯 Is Nothing OrElse 쿾큯.UserId = 0 Then
+            If gobjSessionLoginDetails Is Nothing OrElse gobjSessionLoginDetails.UserId = 0 Then
                 Return False
             End If
 
             ' The connection is reopened only when it is Nothing or Closed.
-            If 퀚퀦 Is Nothing OrElse 퀚퀦.State = ConnectionState.Closed Then
-                UserSettingsSQL.OpenTable(퀚퀦, 쿾큯.UserId)
+            If gobjUserSettingsSqlConn Is Nothing OrElse gobjUserSettingsSqlConn.State = ConnectionState.Closed Then
+                UserSettingsSQL.OpenTable(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId)
             End If
 
             ' A blank default market falls back to the NSE exchange string. If gstrDefaultMarketSetting is Nothing, Trim
             ' throws and nothing at all is saved.
             If gstrDefaultMarketSetting.Trim.Length <= 0 Then
-                gstrDefaultMarketSetting = 쿾큇.GetExchangeString(Constants.General.EX_NSE_VALUE)
+                gstrDefaultMarketSetting = gobjSessionEMS.GetExchangeString(Constants.General.EX_NSE_VALUE)
             End If
 
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.DefaultMarket, gstrDefaultMarketSetting)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.DefaultMarketWatch, 쿾큯.DefaultMWID)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.DelayInScripSearchInMW, glngDelayInScripSearchInMWSetting)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.DelayInUserSearch, glngDelayInUserSearchSetting)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.SearchByLoginID, gblnSearchByLoginIDSetting)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.SearchByFirstName, gblnSearchByFirstNameSetting)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.SearchByLastName, gblnSearchByLastNameSetting)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.MaxCacheUserCollectionCount, glngMaxCacheUserCollectionCountSetting)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ImpVolIntrestRate, gintImpVolIntrestRateSetting)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ImpVolDividentRate, gintImpVolDividentRateSetting)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ShowAdminPopUp, gblnShowAdminPopUpSetting.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.TruncatePolicyAvgPrc, gblnTruncatePolicyAvgPrcSetting.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ThousandSeparator, gblnThousandSeparatorSetting.ToString)
-            UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettingsSQL.MultipleF6Allow, gblnMultipleF6AllowSetting.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.DisableConfirmationPopUp, gblnDisableConfirmationPopUpSetting.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ShowDownloadScriptsWarningOnLogin, gblnShowDownloadScriptsWarningOnLoginSetting.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ReportAccountPrefix, gstrReportAccountPrefixSetting)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.RefreshBooksOnBroadcast, gblnRefreshBooksOnBroadcastSetting.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.RefreshMTMInNetPostion, gblnRefreshMTMInNetPostionSetting.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ShowOnlineMTMPL, gblnShowOnlineMTMPLSetting.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.FilterTimeOutSetting, gintFilterTimeOutSetting)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.FloatingIndices, gblnFloatingIndicesSetting.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ShowAdminOrderTradeMessage, gblnShowAdminOrderTradeMessageSetting.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.HighlightedDecimal, gintHighlightedDecimalSetting.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.BSECOMMDecimal, gintBSECOMMDecimalSetting.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.DisplaySelectedContractInAdd, gblnDisplaySelectedContractInAddSetting.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.DoNotCloseMWonLock, gblnDoNotCloseMWonLockSetting.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.SaveWindowLocationAndState, gblnSaveWindowLocationAndStateSetting.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ArbitrageOrderPriceType, gstrArbitrageOrderPriceTypeSetting)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ArbitrageOrderVolumeType, gstrArbitrageOrderVolumeTypeSetting)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ArbitrageOrderVolumeValue, gstrArbitrageOrderVolumeValueSetting)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ShowOrderDetails, gblnShowOrderDetailsSetting.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ShowSingleLineBroadCast, gblnShowSingleLineBroadCastSetting.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.SetSingleLineFontColourOnly, gblnSetSingleLineFontColourOnlySetting.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ShowExchangeMesages, gblnShowExchangeMesagesSetting.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.SelectedInteractiveMessageFont, gstrSelectedInteractiveMessageFontSetting.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.SelectedIndicesFont, gstrSelectedIndicesFontSetting.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.BUYConfirmMsgColor, gstrBUYConfirmMsgColorSetting.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.SELLConfirmMsgColor, gstrSELLConfirmMsgColorSetting.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.BUYTradeMsgColor, gstrBUYTradeMsgColorSetting.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.SELLTradeMsgColor, gstrSELLTradeMsgColorSetting.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.MBPBuyFOREColor, gstrMBPBuyFOREColorSetting.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.MBPSellFOREColor, gstrMBPSellFOREColorSetting.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.MBPBuyBackGroundColor, gstrMBPBuyBackGroundColorSetting.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.MBPSellBackGroundColor, gstrMBPSellBackGroundColorSetting.ToString)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.DefaultMarket, gstrDefaultMarketSetting)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.DefaultMarketWatch, gobjSessionLoginDetails.DefaultMWID)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.DelayInScripSearchInMW, glngDelayInScripSearchInMWSetting)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.DelayInUserSearch, glngDelayInUserSearchSetting)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.SearchByLoginID, gblnSearchByLoginIDSetting)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.SearchByFirstName, gblnSearchByFirstNameSetting)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.SearchByLastName, gblnSearchByLastNameSetting)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.MaxCacheUserCollectionCount, glngMaxCacheUserCollectionCountSetting)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.ImpVolIntrestRate, gintImpVolIntrestRateSetting)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.ImpVolDividentRate, gintImpVolDividentRateSetting)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.ShowAdminPopUp, gblnShowAdminPopUpSetting.ToString)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.TruncatePolicyAvgPrc, gblnTruncatePolicyAvgPrcSetting.ToString)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.ThousandSeparator, gblnThousandSeparatorSetting.ToString)
+            UserSettings.SetValueForKey(gobjUserSettingsSQLiteConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.MultipleF6Allow, gblnMultipleF6AllowSetting.ToString)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.DisableConfirmationPopUp, gblnDisableConfirmationPopUpSetting.ToString)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.ShowDownloadScriptsWarningOnLogin, gblnShowDownloadScriptsWarningOnLoginSetting.ToString)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.ReportAccountPrefix, gstrReportAccountPrefixSetting)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.RefreshBooksOnBroadcast, gblnRefreshBooksOnBroadcastSetting.ToString)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.RefreshMTMInNetPostion, gblnRefreshMTMInNetPostionSetting.ToString)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.ShowOnlineMTMPL, gblnShowOnlineMTMPLSetting.ToString)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.FilterTimeOutSetting, gintFilterTimeOutSetting)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.FloatingIndices, gblnFloatingIndicesSetting.ToString)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.ShowAdminOrderTradeMessage, gblnShowAdminOrderTradeMessageSetting.ToString)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.HighlightedDecimal, gintHighlightedDecimalSetting.ToString)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.BSECOMMDecimal, gintBSECOMMDecimalSetting.ToString)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.DisplaySelectedContractInAdd, gblnDisplaySelectedContractInAddSetting.ToString)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.DoNotCloseMWonLock, gblnDoNotCloseMWonLockSetting.ToString)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.SaveWindowLocationAndState, gblnSaveWindowLocationAndStateSetting.ToString)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.ArbitrageOrderPriceType, gstrArbitrageOrderPriceTypeSetting)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.ArbitrageOrderVolumeType, gstrArbitrageOrderVolumeTypeSetting)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.ArbitrageOrderVolumeValue, gstrArbitrageOrderVolumeValueSetting)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.ShowOrderDetails, gblnShowOrderDetailsSetting.ToString)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.ShowSingleLineBroadCast, gblnShowSingleLineBroadCastSetting.ToString)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.SetSingleLineFontColourOnly, gblnSetSingleLineFontColourOnlySetting.ToString)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.ShowExchangeMesages, gblnShowExchangeMesagesSetting.ToString)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.SelectedInteractiveMessageFont, gstrSelectedInteractiveMessageFontSetting.ToString)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.SelectedIndicesFont, gstrSelectedIndicesFontSetting.ToString)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.BUYConfirmMsgColor, gstrBUYConfirmMsgColorSetting.ToString)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.SELLConfirmMsgColor, gstrSELLConfirmMsgColorSetting.ToString)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.BUYTradeMsgColor, gstrBUYTradeMsgColorSetting.ToString)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.SELLTradeMsgColor, gstrSELLTradeMsgColorSetting.ToString)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.MBPBuyFOREColor, gstrMBPBuyFOREColorSetting.ToString)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.MBPSellFOREColor, gstrMBPSellFOREColorSetting.ToString)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.MBPBuyBackGroundColor, gstrMBPBuyBackGroundColorSetting.ToString)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.MBPSellBackGroundColor, gstrMBPSellBackGroundColorSetting.ToString)
             ' This value comes from the shared BuySellControl field rather than from a module
             ' field.
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.AccountCode, Global.OrderEntry.BuySellControl.BACKOFFICE_ID_OF_PREVIOUS_ORDER)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.TimeInStatusStripDefault, gblnTimeInStatusStripDefaultSetting.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.TimeInStatusStripForeGroundColor, gstrTimeInStatusStripForeGroundColorSetting.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.TimeInStatusStripBackGroundColor, gstrTimeInStatusStripBackGroundColorSetting.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.DownloadClientMasterOnLogin, gblnDownloadClientMasterOnLoginSetting.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.BeepOnTrade, gblnBeepOnTradeSetting.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.DownloadTradesOnQuery, gblnDownloadTradesOnQuerySetting.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.RowSelectionChangeOnAR, gblnRowSelectionChangeOnARSetting.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.DefaultOpenSearchPanelInBooks, gblnDefaultOpenSearchPanelInBooksSetting.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.FastOrderEntry, gblnFastOrderEntrySetting.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.BeepOnReject, gblnBeepOnRejectSetting.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.BeepOnOrder, gblnBeepOnOrderSetting.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.BeepOnTrigger, gblnBeepOnTriggerSetting.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ShowHeader, frmMultiLegMW_1.SHOW_HEADER)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ShowTitleBar, frmMultiLegMW_1.SHOW_TITLE_BAR)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.MBPConcise, frmMarketByPrice.ShowConciseMBP)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.MBPHideGridLines, frmMarketByPrice.HideGridLines)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ShowTradeTicker, TradeTickerSettings.ShowTradeTicker.ToString())
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.TradeTickerNoOfPanels, TradeTickerSettings.NoOfPanels)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.TradeTickerBuyColor, TradeTickerSettings.BuyColor)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.TradeTickerSellColor, TradeTickerSettings.SellColor)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ShowSymbolColor, MultiLegMW.MWRef.ShowSymbolColor)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.AccountCode, Global.OrderEntry.BuySellControl.BACKOFFICE_ID_OF_PREVIOUS_ORDER)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.TimeInStatusStripDefault, gblnTimeInStatusStripDefaultSetting.ToString)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.TimeInStatusStripForeGroundColor, gstrTimeInStatusStripForeGroundColorSetting.ToString)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.TimeInStatusStripBackGroundColor, gstrTimeInStatusStripBackGroundColorSetting.ToString)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.DownloadClientMasterOnLogin, gblnDownloadClientMasterOnLoginSetting.ToString)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.BeepOnTrade, gblnBeepOnTradeSetting.ToString)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.DownloadTradesOnQuery, gblnDownloadTradesOnQuerySetting.ToString)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.RowSelectionChangeOnAR, gblnRowSelectionChangeOnARSetting.ToString)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.DefaultOpenSearchPanelInBooks, gblnDefaultOpenSearchPanelInBooksSetting.ToString)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.FastOrderEntry, gblnFastOrderEntrySetting.ToString)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.BeepOnReject, gblnBeepOnRejectSetting.ToString)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.BeepOnOrder, gblnBeepOnOrderSetting.ToString)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.BeepOnTrigger, gblnBeepOnTriggerSetting.ToString)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.ShowHeader, frmMultiLegMW_1.SHOW_HEADER)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.ShowTitleBar, frmMultiLegMW_1.SHOW_TITLE_BAR)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.MBPConcise, frmMarketByPrice.ShowConciseMBP)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.MBPHideGridLines, frmMarketByPrice.HideGridLines)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.ShowTradeTicker, TradeTickerSettings.ShowTradeTicker.ToString())
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.TradeTickerNoOfPanels, TradeTickerSettings.NoOfPanels)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.TradeTickerBuyColor, TradeTickerSettings.BuyColor)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.TradeTickerSellColor, TradeTickerSettings.SellColor)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.ShowSymbolColor, MultiLegMW.MWRef.ShowSymbolColor)
 
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.UseColoredReports, gblnUseColoredReportsSetting)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ListViewFont, gstrListViewFontSetting)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.UseColoredReports, gblnUseColoredReportsSetting)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.ListViewFont, gstrListViewFontSetting)
 
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.FreezeOrderKeyBooks, gblnFreezeOrderKeyBooksSetting)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.FreezeTradeKeyBooks, gblnFreezeTradeKeyBooksSetting)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.FreezeNetPtnKeyBooks, gblnFreezeNetPtnKeyBooksSetting)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.FreezeKeyBooks, gblnFreezeKeyBooksSetting)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.FocusMWfrmBks, gblnFocusMWfrmBksSetting)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.FreezeOrderKeyBooks, gblnFreezeOrderKeyBooksSetting)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.FreezeTradeKeyBooks, gblnFreezeTradeKeyBooksSetting)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.FreezeNetPtnKeyBooks, gblnFreezeNetPtnKeyBooksSetting)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.FreezeKeyBooks, gblnFreezeKeyBooksSetting)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.FocusMWfrmBks, gblnFocusMWfrmBksSetting)
 
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ShowSquareOffInNetPosition, gblnShowSquareOffInNetPositionSetting)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ShowCancelAllInOrderBook, gblnShowCancelAllInOrderBookSetting)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.ResizeMainWindow, gblnResizeMainWindowSetting)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.AutoShowExchangeTime, gblnAutoShowExchangeTimeSetting)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.DisableNetposRefreshOnMenuClk, gblnDisableNetposRefreshOnMenuClkSetting)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettings.DefaultKeymap, gstrDefaultKeymapSetting)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.AvgPrcDec, gintAvgPrcDecSetting)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.OpenWindowsInTab, gblnOpenWindowsInTabSetting.ToString)
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.OpenWindowsInLogin, gblnOpenWindowsInLoginSetting.ToString)
-            ' 퀚쿿 must be set by this point. If it is Nothing, the exception is caught and the
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.ShowSquareOffInNetPosition, gblnShowSquareOffInNetPositionSetting)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.ShowCancelAllInOrderBook, gblnShowCancelAllInOrderBookSetting)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.ResizeMainWindow, gblnResizeMainWindowSetting)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.AutoShowExchangeTime, gblnAutoShowExchangeTimeSetting)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.DisableNetposRefreshOnMenuClk, gblnDisableNetposRefreshOnMenuClkSetting)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettings.DefaultKeymap, gstrDefaultKeymapSetting)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.AvgPrcDec, gintAvgPrcDecSetting)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.OpenWindowsInTab, gblnOpenWindowsInTabSetting.ToString)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.OpenWindowsInLogin, gblnOpenWindowsInLoginSetting.ToString)
+            ' gobjMDIWindow must be set by this point. If it is Nothing, the exception is caught and the
             ' function returns False, but every key above has already been written.
-            UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettingsSQL.DefaultIndices, 퀚쿿.GetIndicesByTag)
+            UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettingsSQL.DefaultIndices, gobjMDIWindow.GetIndicesByTag)
             ' True is returned only when every write above finished.
             Return True
 
@@ -416,17 +416,17 @@ Partial Module 퀭
     Public Sub 퀽()
         Try
             Try
-                If 쿾큯 Is Nothing OrElse 쿾큯.UserId = 0 Then
+                If gobjSessionLoginDetails Is Nothing OrElse gobjSessionLoginDetails.UserId = 0 Then
                     Return
                 End If
                 If Not 퀎퀌 AndAlso Not 퀎퀍 Then
-                    UserSettings.OpenTable(퀎큸, 쿾큯.UserId)
-                    UserSettings.SetValueForKey(퀎큸, 쿾큯.UserId, UserSettings.ShowAddScripControl, gblnShowAddScripControlSetting.ToString)
+                    UserSettings.OpenTable(gobjUserSettingsSQLiteConn, gobjSessionLoginDetails.UserId)
+                    UserSettings.SetValueForKey(gobjUserSettingsSQLiteConn, gobjSessionLoginDetails.UserId, UserSettings.ShowAddScripControl, gblnShowAddScripControlSetting.ToString)
                 Else
-                    If 퀚퀦 Is Nothing OrElse 퀚퀦.State = ConnectionState.Closed Then
-                        UserSettingsSQL.OpenTable(퀚퀦, 쿾큯.UserId)
+                    If gobjUserSettingsSqlConn Is Nothing OrElse gobjUserSettingsSqlConn.State = ConnectionState.Closed Then
+                        UserSettingsSQL.OpenTable(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId)
                     End If
-                    UserSettingsSQL.SetValueForKey(퀚퀦, 쿾큯.UserId, UserSettings.ShowAddScripControl, gblnShowAddScripControlSetting.ToString)
+                    UserSettingsSQL.SetValueForKey(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId, UserSettings.ShowAddScripControl, gblnShowAddScripControlSetting.ToString)
                 End If
             Catch ex As System.Exception
                 Dim trace As StackTrace
@@ -445,25 +445,25 @@ Partial Module 퀭
     ''' </summary>
     Public Sub 큈()
         Try
-            If 쿾큯 Is Nothing OrElse 쿾큯.UserId = 0 Then
+            If gobjSessionLoginDetails Is Nothing OrElse gobjSessionLoginDetails.UserId = 0 Then
                 Return
             End If
             If 퀎퀌 OrElse 퀎퀍 Then
                 If gblnSaveWindowLocationAndStateSetting Then
                     ' The settings table is opened before the window table in both branches.
-                    If 퀚퀦 Is Nothing OrElse 퀚퀦.State = ConnectionState.Closed Then
-                        UserSettingsSQL.OpenTable(퀚퀦, 쿾큯.UserId)
+                    If gobjUserSettingsSqlConn Is Nothing OrElse gobjUserSettingsSqlConn.State = ConnectionState.Closed Then
+                        UserSettingsSQL.OpenTable(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId)
                     End If
-                    UserWindowSettingsSQL.OpenTable(퀚퀦, 쿾큯.UserId)
-                    UserWindowSettingsSQL.SaveWindowsLocationAndSize(퀚퀦, GUI.FormDetails.WindowsLocationAndSize, True)
+                    UserWindowSettingsSQL.OpenTable(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId)
+                    UserWindowSettingsSQL.SaveWindowsLocationAndSize(gobjUserSettingsSqlConn, GUI.FormDetails.WindowsLocationAndSize, True)
                 End If
             Else
                 If gblnSaveWindowLocationAndStateSetting Then
-                    If 퀎큸 Is Nothing OrElse 퀎큸.State = ConnectionState.Closed Then
-                        UserSettings.OpenTable(퀎큸, 쿾큯.UserId)
+                    If gobjUserSettingsSQLiteConn Is Nothing OrElse gobjUserSettingsSQLiteConn.State = ConnectionState.Closed Then
+                        UserSettings.OpenTable(gobjUserSettingsSQLiteConn, gobjSessionLoginDetails.UserId)
                     End If
-                    UserWindowSettings.OpenTable(퀎큸, 쿾큯.UserId)
-                    UserWindowSettings.SaveWindowsLocationAndSize(퀎큸, GUI.FormDetails.WindowsLocationAndSize, True)
+                    UserWindowSettings.OpenTable(gobjUserSettingsSQLiteConn, gobjSessionLoginDetails.UserId)
+                    UserWindowSettings.SaveWindowsLocationAndSize(gobjUserSettingsSQLiteConn, GUI.FormDetails.WindowsLocationAndSize, True)
                 End If
             End If
         Catch ex As System.Exception
@@ -471,24 +471,24 @@ Partial Module 퀭
     End Sub
 
     ''' <summary>
-    ''' Writes the shared back-color flags under user id 0 through the SQLite global connection 퀔큊,
-    ''' not the per-user 퀎큸.
+    ''' Writes the shared back-color flags under user id 0 through the SQLite global connection gobjGlobalSettingsSQLiteConn,
+    ''' not the per-user gobjUserSettingsSQLiteConn.
     ''' </summary>
     Public Sub 큘()
-        UserSettings.OpenGlobalTable(퀔큊)
-        UserSettings.SetValueForKey(퀔큊, 0L, UserSettings.ShowButtonBackColor, 퀔퀐)
-        UserSettings.SetValueForKey(퀔큊, 0L, UserSettings.ShowTabBackColor, 퀔퀲)
-        UserSettings.SetValueForKey(퀔큊, 0L, UserSettings.ShowFormBackColor, 퀔퀏)
+        UserSettings.OpenGlobalTable(gobjGlobalSettingsSQLiteConn)
+        UserSettings.SetValueForKey(gobjGlobalSettingsSQLiteConn, 0L, UserSettings.ShowButtonBackColor, 퀔퀐)
+        UserSettings.SetValueForKey(gobjGlobalSettingsSQLiteConn, 0L, UserSettings.ShowTabBackColor, 퀔퀲)
+        UserSettings.SetValueForKey(gobjGlobalSettingsSQLiteConn, 0L, UserSettings.ShowFormBackColor, 퀔퀏)
     End Sub
 
     ''' <summary>
-    ''' The SQL Server counterpart of 큘 writes the same three keys under user id 0 through 퀚퀎.
+    ''' The SQL Server counterpart of 큘 writes the same three keys under user id 0 through gobjGlobalSettingsSqlConn.
     ''' </summary>
     Public Sub 퀕()
-        UserSettingsSQL.OpenGlobalTable(퀚퀎)
-        UserSettingsSQL.SetValueForKey(퀚퀎, 0L, UserSettings.ShowButtonBackColor, 퀔퀐)
-        UserSettingsSQL.SetValueForKey(퀚퀎, 0L, UserSettings.ShowTabBackColor, 퀔퀲)
-        UserSettingsSQL.SetValueForKey(퀚퀎, 0L, UserSettings.ShowFormBackColor, 퀔퀏)
+        UserSettingsSQL.OpenGlobalTable(gobjGlobalSettingsSqlConn)
+        UserSettingsSQL.SetValueForKey(gobjGlobalSettingsSqlConn, 0L, UserSettings.ShowButtonBackColor, 퀔퀐)
+        UserSettingsSQL.SetValueForKey(gobjGlobalSettingsSqlConn, 0L, UserSettings.ShowTabBackColor, 퀔퀲)
+        UserSettingsSQL.SetValueForKey(gobjGlobalSettingsSqlConn, 0L, UserSettings.ShowFormBackColor, 퀔퀏)
     End Sub
 End Module
 End Namespace

@@ -214,19 +214,19 @@ Partial Module 퀭
     Public Sub 퀂()
         Dim ReadMaster As New ConnPorts
         Try
-            퀿큶 = a.fn.퀈()
-            퀿큠 = a.fn.퀈()
-            퀿퀆 = a.fn.퀈()
-            퀿퀎 = a.fn.퀈()
-            퀿퀹 = a.fn.퀈()
-            퀿퀌 = False
+            gstrConnectionModeSetting = a.fn.퀈()
+            gstrBroadcastReceiveIPSetting = a.fn.퀈()
+            gstrBroadcastServerIPSetting = a.fn.퀈()
+            gstrInteractiveIPSetting = a.fn.퀈()
+            gstrBroadcastModeSetting = a.fn.퀈()
+            gblnBroadCastOverHTTPSetting = False
             ReadMaster.ReadPorts(쿾퀥)
-            퀿큶 = ReadMaster.ConnectionMode
-            퀿큠 = ReadMaster.BroadcastReceiveIP
-            퀿퀆 = ReadMaster.BroadcastServerIP
-            퀿퀎 = ReadMaster.InteractiveIP
-            퀿퀹 = ReadMaster.BroadcastMode
-            퀿퀌 = ReadMaster.BroadCastOverHTTP
+            gstrConnectionModeSetting = ReadMaster.ConnectionMode
+            gstrBroadcastReceiveIPSetting = ReadMaster.BroadcastReceiveIP
+            gstrBroadcastServerIPSetting = ReadMaster.BroadcastServerIP
+            gstrInteractiveIPSetting = ReadMaster.InteractiveIP
+            gstrBroadcastModeSetting = ReadMaster.BroadcastMode
+            gblnBroadCastOverHTTPSetting = ReadMaster.BroadCastOverHTTP
         Catch ex As Exception
             Console.WriteLine(ex.Message)
         Finally
@@ -238,20 +238,20 @@ Partial Module 퀭
         Dim Theme_Str As String()
         Try
             Theme_Ts.ReadSettings()
-            퀎퀾 = Theme_Ts.StrTheme
+            gstrThemeName = Theme_Ts.StrTheme
             ' StrThemeRGBs needs at least nine integers separated by "|". For example,
-            ' "10|20|30|40|50|60|70|80|90" sets 퀎큫 to 10 and 퀎큧 to 90. Fewer parts or non-numeric
+            ' "10|20|30|40|50|60|70|80|90" sets gintThemeMinorR to 10 and gintThemeMajorGrade2B to 90. Fewer parts or non-numeric
             ' text throw; the error is logged, and colours set before the failure stay.
             Theme_Str = Theme_Ts.StrThemeRGBs.Split("|"c)
-            퀎큫 = CInt(Theme_Str(0).ToString)
-            퀎퀪 = CInt(Theme_Str(1).ToString)
-            퀎퀢 = CInt(Theme_Str(2).ToString)
-            퀎큀 = CInt(Theme_Str(3).ToString)
-            퀎퀑 = CInt(Theme_Str(4).ToString)
-            퀎큷 = CInt(Theme_Str(5).ToString)
-            퀎큑 = CInt(Theme_Str(6).ToString)
-            퀎퀩 = CInt(Theme_Str(7).ToString)
-            퀎큧 = CInt(Theme_Str(8).ToString)
+            gintThemeMinorR = CInt(Theme_Str(0).ToString)
+            gintThemeMinorG = CInt(Theme_Str(1).ToString)
+            gintThemeMinorB = CInt(Theme_Str(2).ToString)
+            gintThemeMajorGrade1R = CInt(Theme_Str(3).ToString)
+            gintThemeMajorGrade1G = CInt(Theme_Str(4).ToString)
+            gintThemeMajorGrade1B = CInt(Theme_Str(5).ToString)
+            gintThemeMajorGrade2R = CInt(Theme_Str(6).ToString)
+            gintThemeMajorGrade2G = CInt(Theme_Str(7).ToString)
+            gintThemeMajorGrade2B = CInt(Theme_Str(8).ToString)
 
             Dim Theme_FontStr As String()
             ' The font string needs at least three integers separated by "|".
@@ -278,31 +278,31 @@ Partial Module 퀭
             gobjSessionConnParameters.PROXYUSER = CS.ProxyUser
             gobjSessionConnParameters.PROXYPASSWORD = CS.ProxyPassword
 
-            퀎큟 = CS.VSATUser
+            gblnVSATUserSetting = CS.VSATUser
 
-            퀎큥 = CS.FtpServer
-            퀎큔 = CS.FtpUserName
-            퀎퀳 = CS.FtpPassword
-            퀎쿽 = CS.FtpPath
-            퀎크 = CS.FtpMastersFileName
-            퀎쿻 = CS.FtpScreensFileName
-            퀎큒 = CS.FtpCommoditiesFileName
-            퀿퀤 = CS.LockInterval
-            퀿퀛 = CS.LogOutTime
-            퀎큢 = CS.HTTPTimeOut
+            gstrFtpServerSetting = CS.FtpServer
+            gstrFtpUserNameSetting = CS.FtpUserName
+            gstrFtpPasswordSetting = CS.FtpPassword
+            gstrFtpPathSetting = CS.FtpPath
+            gstrFtpMastersFileNameSetting = CS.FtpMastersFileName
+            gstrFtpScreensFileNameSetting = CS.FtpScreensFileName
+            gstrFtpCommoditiesFileNameSetting = CS.FtpCommoditiesFileName
+            glngLockIntervalSetting = CS.LockInterval
+            glngLogOutTimeSetting = CS.LogOutTime
+            gintHTTPTimeOutSetting = CS.HTTPTimeOut
             ' This timeout is shared by every GetDataForStocks user, not just this module.
             DataForStocks.GetDataForStocks.HttpTimeOut = CS.HTTPTimeOut
-            퀎큋 = CS.HTTPCompressed
-            퀔큖 = CS.UseSecureHTTP
+            gblnHTTPCompressedSetting = CS.HTTPCompressed
+            gblnUseSecureHTTPSetting = CS.UseSecureHTTP
 
             SocketCompression = CS.SocketCompression
 
             쿾퀞 = CS.CombinedMBP
             쿾쿿 = CS.CombinedMBP
             gobjDataForStocks = GetNewDataForStocksObject()
-            ' 퀔큖 is copied to both DataForStocks and gobjSessionConnParameters so all request paths agree on the secure
+            ' gblnUseSecureHTTPSetting is copied to both DataForStocks and gobjSessionConnParameters so all request paths agree on the secure
             ' setting.
-            If 퀔큖 = True Then
+            If gblnUseSecureHTTPSetting = True Then
                 DataForStocks.GetDataForStocks.Use_SecureConnection = True
                 gobjSessionConnParameters.UserSecureHTTP = True
             Else
@@ -320,8 +320,8 @@ Partial Module 퀭
 
     ''' <summary>
     ''' The first missing item wins, so the order of checks sets which message the user sees. When
-    ''' every check passes, this returns a.fn.퀈(). For the 퀘퀍, 퀘퀀 and 퀘퀦 values of 퀿큶 this also
-    ''' overwrites 퀿퀹.
+    ''' every check passes, this returns a.fn.퀈(). For the 퀘퀍, 퀘퀀 and 퀘퀦 values of gstrConnectionModeSetting this also
+    ''' overwrites gstrBroadcastModeSetting.
     ''' </summary>
     Public Function 큣() As String
         Dim sRetMsg As String
@@ -336,42 +336,42 @@ Partial Module 퀭
             sRetMsg = a.fn.큪퀨()
             Return sRetMsg
         End If
-        If 퀿퀎.Trim.Length = 0 Then
+        If gstrInteractiveIPSetting.Trim.Length = 0 Then
             sRetMsg = a.fn.큪퀾()
             Return sRetMsg
         End If
-        If 퀿퀆.Trim.Length = 0 Then
+        If gstrBroadcastServerIPSetting.Trim.Length = 0 Then
             sRetMsg = a.fn.큪큥()
             Return sRetMsg
         End If
-        If 퀿큶.Trim.Length = 0 Then
+        If gstrConnectionModeSetting.Trim.Length = 0 Then
             sRetMsg = a.fn.큪큔()
             Return sRetMsg
         End If
-        If 퀿큶 = a.fn.퀘퀍() Then
-            If 퀿퀆.Trim.Length = 0 Then
+        If gstrConnectionModeSetting = a.fn.퀘퀍() Then
+            If gstrBroadcastServerIPSetting.Trim.Length = 0 Then
                 sRetMsg = a.fn.큪퀳()
                 Return sRetMsg
             End If
-            퀿퀹 = a.fn.퀘큠()
-        ElseIf 퀿큶 = a.fn.퀘퀀() OrElse 퀿큶 = a.fn.퀘퀦() Then
-            If 퀿퀆.Trim.Length = 0 OrElse 퀿큠.Trim.Length = 0 Then
+            gstrBroadcastModeSetting = a.fn.퀘큠()
+        ElseIf gstrConnectionModeSetting = a.fn.퀘퀀() OrElse gstrConnectionModeSetting = a.fn.퀘퀦() Then
+            If gstrBroadcastServerIPSetting.Trim.Length = 0 OrElse gstrBroadcastReceiveIPSetting.Trim.Length = 0 Then
                 sRetMsg = a.fn.큪쿽()
                 Return sRetMsg
             End If
-            퀿퀹 = a.fn.퀫퀬()
-        ElseIf 퀿큶 = a.fn.퀘퀌() Then
-            If 퀿퀹.Trim.Length = 0 Then
+            gstrBroadcastModeSetting = a.fn.퀫퀬()
+        ElseIf gstrConnectionModeSetting = a.fn.퀘퀌() Then
+            If gstrBroadcastModeSetting.Trim.Length = 0 Then
                 sRetMsg = a.fn.큪크()
                 Return sRetMsg
             End If
-            If 퀿퀹 = a.fn.퀫퀬() Then
-                If 퀿퀆.Trim.Length = 0 Then
+            If gstrBroadcastModeSetting = a.fn.퀫퀬() Then
+                If gstrBroadcastServerIPSetting.Trim.Length = 0 Then
                     sRetMsg = a.fn.큪쿻()
                     Return sRetMsg
                 End If
-            ElseIf 퀿퀹 = a.fn.퀘쿾() Then
-                If 퀿큠.Trim.Length = 0 Then
+            ElseIf gstrBroadcastModeSetting = a.fn.퀘쿾() Then
+                If gstrBroadcastReceiveIPSetting.Trim.Length = 0 Then
                     sRetMsg = a.fn.큪큒()
                     Return sRetMsg
                 End If
@@ -382,11 +382,11 @@ Partial Module 퀭
         Return sRetMsg
     End Function
     Public Sub 쿼()
-        If 퀿큶 Is Nothing Then 퀿큶 = a.fn.퀈()
-        If 퀿큠 Is Nothing Then 퀿큠 = a.fn.퀈()
-        If 퀿퀆 Is Nothing Then 퀿퀆 = a.fn.퀈()
-        If 퀿퀎 Is Nothing Then 퀿퀎 = a.fn.퀈()
-        If 퀿퀹 Is Nothing Then 퀿퀹 = a.fn.퀈()
+        If gstrConnectionModeSetting Is Nothing Then gstrConnectionModeSetting = a.fn.퀈()
+        If gstrBroadcastReceiveIPSetting Is Nothing Then gstrBroadcastReceiveIPSetting = a.fn.퀈()
+        If gstrBroadcastServerIPSetting Is Nothing Then gstrBroadcastServerIPSetting = a.fn.퀈()
+        If gstrInteractiveIPSetting Is Nothing Then gstrInteractiveIPSetting = a.fn.퀈()
+        If gstrBroadcastModeSetting Is Nothing Then gstrBroadcastModeSetting = a.fn.퀈()
     End Sub
     ''' <summary>
     ''' DoEvents can run other queued UI events, including handlers that re-enter this module.
@@ -398,14 +398,14 @@ Partial Module 퀭
 
     End Sub
     ''' <summary>
-    ''' There is no length check here, and the protocol follows 퀔큖 alone. Any failure while fetching
+    ''' There is no length check here, and the protocol follows gblnUseSecureHTTPSetting alone. Any failure while fetching
     ''' the certificate yields Nothing.
     ''' </summary>
     Public Function 큕(ByVal URL As String, ByVal ParamsArr() As String, ByVal ValuesArr() As String) As System.Security.Cryptography.X509Certificates.X509Certificate
         Dim HttpHelper As HTTPRequestHelper.HTTPHelper
         HttpHelper = New HTTPRequestHelper.HTTPHelper
         HttpHelper.Method = a.fn.퀟큟()
-        HttpHelper.TimeOut = 퀎큢
+        HttpHelper.TimeOut = gintHTTPTimeOutSetting
         HttpHelper.IsExpect100Continue = 퀎퀖
 
         If gobjSessionConnParameters.PROXYSERVER IsNot Nothing Then
@@ -416,14 +416,14 @@ Partial Module 퀭
                 HttpHelper.ProxyUserPassword = gobjSessionConnParameters.PROXYPASSWORD
             End If
         End If
-        If 퀔큖 = True Then
+        If gblnUseSecureHTTPSetting = True Then
             HttpHelper.Protocol = a.fn.큓큣()
         Else
             HttpHelper.Protocol = a.fn.큓큵()
         End If
         HttpHelper.Server = gobjSessionConnParameters.SERVER
         HttpHelper.Servlet = URL
-        HttpHelper.CompressData = 퀎큋
+        HttpHelper.CompressData = gblnHTTPCompressedSetting
         ParamsArr(ParamsArr.Length - 1) = gobjSessionConnParameters.ThickClientParameter
         ValuesArr(ValuesArr.Length - 1) = gobjSessionConnParameters.ThickClientValue
         ParamsArr(ParamsArr.Length - 2) = gobjSessionConnParameters.LoginKeyName
@@ -456,7 +456,7 @@ Partial Module 퀭
         End If
         HttpHelper = New HTTPRequestHelper.HTTPHelper
         HttpHelper.Method = a.fn.퀟큟()
-        HttpHelper.TimeOut = 퀎큢
+        HttpHelper.TimeOut = gintHTTPTimeOutSetting
         HttpHelper.IsExpect100Continue = 퀎퀖
 
         If gobjSessionConnParameters.PROXYSERVER IsNot Nothing Then
@@ -467,17 +467,17 @@ Partial Module 퀭
                 HttpHelper.ProxyUserPassword = gobjSessionConnParameters.PROXYPASSWORD
             End If
         End If
-        ' The protocol depends only on IsServletInSecureList(URL) and 퀔큖. The secure argument is overwritten here, so
+        ' The protocol depends only on IsServletInSecureList(URL) and gblnUseSecureHTTPSetting. The secure argument is overwritten here, so
         ' the value a caller passes has no effect.
         secure = IsServletInSecureList(URL)
-        If secure OrElse 퀔큖 = True Then
+        If secure OrElse gblnUseSecureHTTPSetting = True Then
             HttpHelper.Protocol = a.fn.큓큣()
         Else
             HttpHelper.Protocol = a.fn.큓큵()
         End If
         HttpHelper.Server = gobjSessionConnParameters.SERVER
         HttpHelper.Servlet = URL
-        HttpHelper.CompressData = 퀎큋
+        HttpHelper.CompressData = gblnHTTPCompressedSetting
         HttpHelper.OrderNumberForCancel = sOrderNumber
         HttpHelper.isOrderBook = isOrderBook
         ParamsArr(ParamsArr.Length - 1) = gobjSessionConnParameters.ThickClientParameter
@@ -521,7 +521,7 @@ Partial Module 퀭
     End Function
 
     ''' <summary>
-    ''' This is the same as the 큕 overload with a callback, except that the host is 퀿퀎 joined with
+    ''' This is the same as the 큕 overload with a callback, except that the host is gstrInteractiveIPSetting joined with
     ''' a.fn.큪큗() instead of gobjSessionConnParameters.SERVER. It also leaves IsExpect100Continue at the helper's default.
     ''' </summary>
     Public Function 퀫(ByVal URL As String, ByVal ParamsArr() As String, ByVal ValuesArr() As String, Optional ByVal secure As Boolean = False, Optional ByVal Callback As [Delegate] = Nothing, Optional ByVal isOrderBook As Boolean = False, Optional ByVal sOrderNumber As String = "") As String
@@ -533,7 +533,7 @@ Partial Module 퀭
         End If
         HttpHelper = New HTTPRequestHelper.HTTPHelper
         HttpHelper.Method = a.fn.퀟큟()
-        HttpHelper.TimeOut = 퀎큢
+        HttpHelper.TimeOut = gintHTTPTimeOutSetting
 
         If gobjSessionConnParameters.PROXYSERVER IsNot Nothing Then
             HttpHelper.ProxyServer = gobjSessionConnParameters.PROXYSERVER
@@ -544,14 +544,14 @@ Partial Module 퀭
             End If
         End If
         secure = IsServletInSecureList(URL)
-        If secure OrElse 퀔큖 = True Then
+        If secure OrElse gblnUseSecureHTTPSetting = True Then
             HttpHelper.Protocol = a.fn.큓큣()
         Else
             HttpHelper.Protocol = a.fn.큓큵()
         End If
-        HttpHelper.Server = 퀿퀎 & a.fn.큪큗()
+        HttpHelper.Server = gstrInteractiveIPSetting & a.fn.큪큗()
         HttpHelper.Servlet = URL
-        HttpHelper.CompressData = 퀎큋
+        HttpHelper.CompressData = gblnHTTPCompressedSetting
         HttpHelper.OrderNumberForCancel = sOrderNumber
         HttpHelper.isOrderBook = isOrderBook
         ParamsArr(ParamsArr.Length - 1) = gobjSessionConnParameters.ThickClientParameter
@@ -598,7 +598,7 @@ Partial Module 퀭
         Dim ValuesStr(1) As String
         gobjSessionHTTPHelper = New HTTPRequestHelper.HTTPHelper
         gobjSessionHTTPHelper.Method = a.fn.퀟큟()
-        gobjSessionHTTPHelper.TimeOut = 퀎큢
+        gobjSessionHTTPHelper.TimeOut = gintHTTPTimeOutSetting
         gobjSessionHTTPHelper.IsExpect100Continue = 퀎퀖
         If gobjSessionConnParameters.PROXYSERVER IsNot Nothing Then
             gobjSessionHTTPHelper.ProxyServer = gobjSessionConnParameters.PROXYSERVER
@@ -611,7 +611,7 @@ Partial Module 퀭
             gobjSessionHTTPHelper.ProxyUserPassword = gobjSessionConnParameters.PROXYPASSWORD
         End If
         secure = IsServletInSecureList(URL)
-        If secure OrElse 퀔큖 = True Then
+        If secure OrElse gblnUseSecureHTTPSetting = True Then
             gobjSessionHTTPHelper.Protocol = a.fn.큓큣()
         Else
             gobjSessionHTTPHelper.Protocol = a.fn.큓큵()
@@ -626,7 +626,7 @@ Partial Module 퀭
         Else
             ValueArr(0) = gobjSessionConnParameters.LoginKeyValue
         End If
-        gobjSessionHTTPHelper.CompressData = 퀎큋
+        gobjSessionHTTPHelper.CompressData = gblnHTTPCompressedSetting
         ParamsArr.Add(gobjSessionConnParameters.LoginKeyName, ValueArr)
         gobjSessionHTTPHelper.setValues(ParamsArr)
         Try
@@ -653,7 +653,7 @@ Partial Module 퀭
         End If
         HttpHelper = New HTTPRequestHelper.HTTPHelper
         HttpHelper.Method = a.fn.퀟큟()
-        HttpHelper.TimeOut = 퀎큢
+        HttpHelper.TimeOut = gintHTTPTimeOutSetting
         HttpHelper.IsExpect100Continue = 퀎퀖
         If gobjSessionConnParameters.PROXYSERVER IsNot Nothing Then
             HttpHelper.ProxyServer = gobjSessionConnParameters.PROXYSERVER
@@ -664,14 +664,14 @@ Partial Module 퀭
             End If
         End If
         secure = IsServletInSecureList(URL)
-        If secure OrElse 퀔큖 = True Then
+        If secure OrElse gblnUseSecureHTTPSetting = True Then
             HttpHelper.Protocol = a.fn.큓큣()
         Else
             HttpHelper.Protocol = a.fn.큓큵()
         End If
         HttpHelper.Server = gobjSessionConnParameters.SERVER
         HttpHelper.Servlet = URL
-        HttpHelper.CompressData = 퀎큋
+        HttpHelper.CompressData = gblnHTTPCompressedSetting
 
         ParamsArr(ParamsArr.Length - 1) = gobjSessionConnParameters.ThickClientParameter
         ValuesArr(ValuesArr.Length - 1) = gobjSessionConnParameters.ThickClientValue

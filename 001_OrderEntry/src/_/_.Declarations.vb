@@ -12,7 +12,7 @@ Partial Module 퀭
     Public gobjFastOrderEntryPanel As frmFastOrderEntryPanel
     Public 퀔큋 As Boolean
 
-    Public 퀿퀹 As String
+    Public gstrBroadcastModeSetting As String
     Public 퀿퀍 As SocketConnection.SocketHelper
     Public 퀿퀦 As SocketConnection.SocketHelper
     Public 퀿큎 As SocketConnection.SocketHelper
@@ -36,7 +36,7 @@ Partial Module 퀭
     ''' </summary>
     Public 퀎클 As Integer
     Public gblnShowAddScripControlSetting As Boolean
-    Public 퀎퀢 As Integer
+    Public gintThemeMinorB As Integer
     Public 퀿퀔 As Boolean
 
     Public 퀿큪 As Boolean
@@ -642,9 +642,9 @@ Partial Module 퀭
                     If 퀿큪 Then
                         큓(eTickData)
                     Else
-                        ' For these two 퀿퀹 values only 퀿큎 is used. Otherwise 퀿퀦 is the fallback
+                        ' For these two gstrBroadcastModeSetting values only 퀿큎 is used. Otherwise 퀿퀦 is the fallback
                         ' when 퀿큎 is Nothing. These sends do not check ConnectedToServer.
-                        If 퀿퀹 = a.fn.퀫퀬() Or 퀿퀹 = a.fn.퀘쿾() Then
+                        If gstrBroadcastModeSetting = a.fn.퀫퀬() Or gstrBroadcastModeSetting = a.fn.퀘쿾() Then
                             If 퀿큎 IsNot Nothing Then
                                 퀿큎.send(eTickData, False)
                                 If IsThisMarketWatchScript Then

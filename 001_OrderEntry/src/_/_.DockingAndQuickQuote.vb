@@ -344,7 +344,7 @@ Partial Module 퀭
                 content.Title = title
                 content.FullTitle = title
                 content.CloseButton = False
-                content.Control.BackColor = (System.Drawing.Color.FromArgb(퀎큫, 퀎퀪, 퀎퀢))
+                content.Control.BackColor = (System.Drawing.Color.FromArgb(gintThemeMinorR, gintThemeMinorG, gintThemeMinorB))
                 content.AutoHideSize = New System.Drawing.Size(245, 100)
                 content.DisplaySize = New System.Drawing.Size(245, 100)
                 content.FloatingSize = New System.Drawing.Size(245, 450)
@@ -356,7 +356,7 @@ Partial Module 퀭
                 ' This docks the manager's first content, which is the one just added only when
                 ' the manager held no content before.
                 dockManager.Contents(0).Docked = True
-                dockManager.BackColor = (System.Drawing.Color.FromArgb(퀎큀, 퀎퀑, 퀎큷))
+                dockManager.BackColor = (System.Drawing.Color.FromArgb(gintThemeMajorGrade1R, gintThemeMajorGrade1G, gintThemeMajorGrade1B))
                 dockManager.InactiveTextColor = (System.Drawing.Color.FromArgb(퀎퀊, 퀎퀥, 퀎퀨))
 
                 dockManager.ActiveTextColor = (System.Drawing.Color.FromArgb(퀎퀊, 퀎퀥, 퀎퀨))
@@ -387,7 +387,7 @@ Partial Module 퀭
                 content.Title = title
                 content.FullTitle = title
                 content.CloseButton = False
-                content.Control.BackColor = (System.Drawing.Color.FromArgb(퀎큫, 퀎퀪, 퀎퀢))
+                content.Control.BackColor = (System.Drawing.Color.FromArgb(gintThemeMinorR, gintThemeMinorG, gintThemeMinorB))
                 content.AutoHideSize = New System.Drawing.Size(245, 100)
                 content.DisplaySize = New System.Drawing.Size(245, 100)
                 content.FloatingSize = New System.Drawing.Size(245, 450)
@@ -396,7 +396,7 @@ Partial Module 퀭
                 퀚큢 = dockManager.AddContentWithState(content, CType(state, Crownwood.Magic.Docking.State))
                 dockManager.AddContentToWindowContent(content, 퀚큢)
                 dockManager.Contents(0).Docked = True
-                dockManager.BackColor = (System.Drawing.Color.FromArgb(퀎큀, 퀎퀑, 퀎큷))
+                dockManager.BackColor = (System.Drawing.Color.FromArgb(gintThemeMajorGrade1R, gintThemeMajorGrade1G, gintThemeMajorGrade1B))
                 dockManager.ActiveTextColor = (System.Drawing.Color.FromArgb(퀎퀊, 퀎퀥, 퀎퀨))
                 dockManager.InactiveTextColor = (System.Drawing.Color.FromArgb(퀎퀊, 퀎퀥, 퀎퀨))
                 dockManager.Container.ForeColor = (Color.FromArgb(퀎퀊, 퀎퀥, 퀎퀨))

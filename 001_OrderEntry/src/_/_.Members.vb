@@ -12,44 +12,44 @@ Partial Friend Module 퀭
 #Region "Connection settings of the session"
     Public gobjSessionConnParameters As Utilities.UtilitiesHelper.UtilityConnParameters
     Public 쿾퀥 As String = "LAN"
-    Public 퀎큟 As Boolean
-    Public 퀎큥 As String
-    Public 퀎큔 As String
-    Public 퀎퀳 As String
-    Public 퀎쿽 As String
-    Public 퀎크 As String
-    Public 퀎쿻 As String
-    Public 퀎큒 As String
-    Public 퀿퀤 As Long
-    Public 퀿퀛 As Long
-    Public 퀎큢 As Integer
-    Public 퀎큋 As Boolean
-    Public 퀔큖 As Boolean
+    Public gblnVSATUserSetting As Boolean
+    Public gstrFtpServerSetting As String
+    Public gstrFtpUserNameSetting As String
+    Public gstrFtpPasswordSetting As String
+    Public gstrFtpPathSetting As String
+    Public gstrFtpMastersFileNameSetting As String
+    Public gstrFtpScreensFileNameSetting As String
+    Public gstrFtpCommoditiesFileNameSetting As String
+    Public glngLockIntervalSetting As Long
+    Public glngLogOutTimeSetting As Long
+    Public gintHTTPTimeOutSetting As Integer
+    Public gblnHTTPCompressedSetting As Boolean
+    Public gblnUseSecureHTTPSetting As Boolean
     Public 쿾퀞 As Boolean
     Public 쿾쿿 As Boolean
     Public 퀎퀖 As Boolean
     Public gobjSessionHTTPHelper As HTTPRequestHelper.HTTPHelper
-    Public 퀿큶 As String
-    Public 퀿큠 As String
-    Public 퀿퀆 As String
-    Public 퀿퀎 As String
+    Public gstrConnectionModeSetting As String
+    Public gstrBroadcastReceiveIPSetting As String
+    Public gstrBroadcastServerIPSetting As String
+    Public gstrInteractiveIPSetting As String
     Public 퀿큹 As Boolean
-    Public 퀿퀌 As Boolean
+    Public gblnBroadCastOverHTTPSetting As Boolean
 #End Region
 
 #Region "Theme colours"
-    Public 퀎퀾 As String
-    Public 퀎큑 As Integer
-    Public 퀎퀩 As Integer
-    Public 퀎큧 As Integer
+    Public gstrThemeName As String
+    Public gintThemeMajorGrade2R As Integer
+    Public gintThemeMajorGrade2G As Integer
+    Public gintThemeMajorGrade2B As Integer
     Public 퀎퀊 As Integer
     Public 퀎퀥 As Integer
     Public 퀎퀨 As Integer
-    Public 퀎큫 As Integer
-    Public 퀎퀪 As Integer
-    Public 퀎큀 As Integer
-    Public 퀎퀑 As Integer
-    Public 퀎큷 As Integer
+    Public gintThemeMinorR As Integer
+    Public gintThemeMinorG As Integer
+    Public gintThemeMajorGrade1R As Integer
+    Public gintThemeMajorGrade1G As Integer
+    Public gintThemeMajorGrade1B As Integer
 #End Region
 
 #Region "The user's settings"

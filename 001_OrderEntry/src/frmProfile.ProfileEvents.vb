@@ -201,7 +201,7 @@ Partial Public Class frmProfile
 
         Catch ex As Exception
 
-            MyMessage.Show(ex.Message, Global.큕.퀭.쿾퀳, Me.Text, CustomDialogIcons.Warning)
+            MyMessage.Show(ex.Message, Global.큕.퀭.gstrApplicationName, Me.Text, CustomDialogIcons.Warning)
             Me.Cursor = Cursors.Default
             Exit Sub
 
@@ -226,7 +226,7 @@ Partial Public Class frmProfile
 
             Else
 
-                MyMessage.Show(a.fn.퀦퀜(), Global.큕.퀭.쿾퀳, Me.Text, CustomDialogIcons.Information)
+                MyMessage.Show(a.fn.퀦퀜(), Global.큕.퀭.gstrApplicationName, Me.Text, CustomDialogIcons.Information)
                 Me.lstProfiles.Items.Clear()
                 Me.btnGetProfileDetails.Enabled = False
 
@@ -259,7 +259,7 @@ Partial Public Class frmProfile
         End If
         If Me.lstProfiles.SelectedItems.Count <= 0 Then
 
-            MyMessage.Show(a.fn.퀦큹(), Global.큕.퀭.쿾퀳, Me.Text, CustomDialogIcons.Information)
+            MyMessage.Show(a.fn.퀦큹(), Global.큕.퀭.gstrApplicationName, Me.Text, CustomDialogIcons.Information)
             Exit Sub
 
         End If
@@ -278,7 +278,7 @@ Partial Public Class frmProfile
 
         Catch ex As Exception
 
-            MyMessage.Show(ex.Message, Global.큕.퀭.쿾퀳, Me.Text, CustomDialogIcons.Warning)
+            MyMessage.Show(ex.Message, Global.큕.퀭.gstrApplicationName, Me.Text, CustomDialogIcons.Warning)
             Me.큊퀪 = False
             Me.큊퀢 = False
             Me.큊퀊 = String.Empty
@@ -292,7 +292,7 @@ Partial Public Class frmProfile
         If response.Substring(0, 1) = a.fn.큈() Then
 
             Me.Cursor = Cursors.Default
-            MyMessage.Show(response.Substring(1), Global.큕.퀭.쿾퀳, Me.Text, CustomDialogIcons.Warning)
+            MyMessage.Show(response.Substring(1), Global.큕.퀭.gstrApplicationName, Me.Text, CustomDialogIcons.Warning)
             Me.큊퀊 = String.Empty
             Me.큊퀨 = String.Empty
             Me.큊퀪 = False
@@ -349,7 +349,7 @@ Partial Public Class frmProfile
 
         If IsValidInput() = False Then
 
-            MyMessage.Show(a.fn.퀦퀒(), Global.큕.퀭.쿾퀳, Me.Text, CustomDialogIcons.Warning)
+            MyMessage.Show(a.fn.퀦퀒(), Global.큕.퀭.gstrApplicationName, Me.Text, CustomDialogIcons.Warning)
 
             Exit Sub
 
@@ -403,7 +403,7 @@ Partial Public Class frmProfile
 
             Catch ex As Exception
 
-                MyMessage.Show(ex.Message, Global.큕.퀭.쿾퀳, Me.Text, CustomDialogIcons.Warning)
+                MyMessage.Show(ex.Message, Global.큕.퀭.gstrApplicationName, Me.Text, CustomDialogIcons.Warning)
                 Me.Cursor = Cursors.Default
                 Exit Sub
 
@@ -415,7 +415,7 @@ Partial Public Class frmProfile
             ' way, row 0 field 1 is shown as the message.
             If response.Trim.Substring(0, 1) = a.fn.퀒() Then
 
-                MyMessage.Show(Me.큊퀥.getField(0, 1), Global.큕.퀭.쿾퀳, Me.Text, CustomDialogIcons.Information)
+                MyMessage.Show(Me.큊퀥.getField(0, 1), Global.큕.퀭.gstrApplicationName, Me.Text, CustomDialogIcons.Information)
 
                 If Me.큊퀪 Then
 
@@ -477,7 +477,7 @@ Partial Public Class frmProfile
 
             Else
 
-                MyMessage.Show(Me.큊퀥.getField(0, 1), Global.큕.퀭.쿾퀳, Me.Text, CustomDialogIcons.Information)
+                MyMessage.Show(Me.큊퀥.getField(0, 1), Global.큕.퀭.gstrApplicationName, Me.Text, CustomDialogIcons.Information)
                 Me.btnFindProfiles.Enabled = False
                 Me.btnAddProfile.Enabled = False
 
@@ -503,7 +503,7 @@ Partial Public Class frmProfile
 
         If Me.lstProfiles.SelectedItems.Count <= 0 Then
 
-            MyMessage.Show(a.fn.퀦큹(), Global.큕.퀭.쿾퀳, Me.Text, CustomDialogIcons.Information)
+            MyMessage.Show(a.fn.퀦큹(), Global.큕.퀭.gstrApplicationName, Me.Text, CustomDialogIcons.Information)
             Exit Sub
 
         End If
@@ -511,7 +511,7 @@ Partial Public Class frmProfile
         Dim result As CustomDialogResults
         Dim item As ProfileItem = Me.lstProfiles.SelectedItems.Item(0)
 
-        result = MyMessage.Show(a.fn.퀦퀝() & item.PFName, Global.큕.퀭.쿾퀳, Me.Text, CustomDialogButtons.YesNoCancel, CustomDialogIcons.Question)
+        result = MyMessage.Show(a.fn.퀦퀝() & item.PFName, Global.큕.퀭.gstrApplicationName, Me.Text, CustomDialogButtons.YesNoCancel, CustomDialogIcons.Question)
 
         ' Only Yes deletes. No and Cancel change nothing besides the flags.
         If result = CustomDialogResults.Yes Then
@@ -530,7 +530,7 @@ Partial Public Class frmProfile
 
             Catch ex As Exception
 
-                MyMessage.Show(ex.Message, Global.큕.퀭.쿾퀳, Me.Text, CustomDialogIcons.Warning)
+                MyMessage.Show(ex.Message, Global.큕.퀭.gstrApplicationName, Me.Text, CustomDialogIcons.Warning)
 
             End Try
 
@@ -540,11 +540,11 @@ Partial Public Class frmProfile
             ' that field is not numeric.
             If CDbl(Me.큊퀥.getField(0, 0)) <> 0 Then
 
-                MyMessage.Show(Me.큊퀥.getField(0, 1), Global.큕.퀭.쿾퀳, Me.Text, CustomDialogIcons.Warning)
+                MyMessage.Show(Me.큊퀥.getField(0, 1), Global.큕.퀭.gstrApplicationName, Me.Text, CustomDialogIcons.Warning)
 
             Else
 
-                MyMessage.Show(Me.큊퀥.getField(0, 1), Global.큕.퀭.쿾퀳, Me.Text, CustomDialogIcons.Information)
+                MyMessage.Show(Me.큊퀥.getField(0, 1), Global.큕.퀭.gstrApplicationName, Me.Text, CustomDialogIcons.Information)
                 Me.lstProfiles.Items.Remove(item)
 
             End If
@@ -617,7 +617,7 @@ Partial Public Class frmProfile
         If Me.txtPFName.Text.Trim() <> Me.큊퀨 Then
 
             Dim result As CustomDialogResults
-            result = MyMessage.Show(a.fn.퀦퀠(), Global.큕.퀭.쿾퀳, Me.Text, CustomDialogButtons.YesNoCancel, CustomDialogIcons.Question)
+            result = MyMessage.Show(a.fn.퀦퀠(), Global.큕.퀭.gstrApplicationName, Me.Text, CustomDialogButtons.YesNoCancel, CustomDialogIcons.Question)
 
             ' Only Cancel restores the saved name and goes on to load the tab. Yes and No both
             ' return without touching the tab's control.
@@ -664,7 +664,7 @@ Partial Public Class frmProfile
         If Me.txtPFName.Text.Trim() <> Me.큊퀨 Then
 
             Dim result As CustomDialogResults
-            result = MyMessage.Show(a.fn.퀦퀠(), Global.큕.퀭.쿾퀳, Me.Text, CustomDialogButtons.YesNoCancel, CustomDialogIcons.Question)
+            result = MyMessage.Show(a.fn.퀦퀠(), Global.큕.퀭.gstrApplicationName, Me.Text, CustomDialogButtons.YesNoCancel, CustomDialogIcons.Question)
 
             If result = CustomDialogResults.Cancel Then
 
@@ -707,7 +707,7 @@ Partial Public Class frmProfile
         If Me.txtPFName.Text.Trim() <> Me.큊퀨 Then
 
             Dim result As CustomDialogResults
-            result = MyMessage.Show(a.fn.퀦퀠(), Global.큕.퀭.쿾퀳, Me.Text, CustomDialogButtons.YesNoCancel, CustomDialogIcons.Question)
+            result = MyMessage.Show(a.fn.퀦퀠(), Global.큕.퀭.gstrApplicationName, Me.Text, CustomDialogButtons.YesNoCancel, CustomDialogIcons.Question)
 
             If result = CustomDialogResults.Cancel Then
 
@@ -747,7 +747,7 @@ Partial Public Class frmProfile
         If Me.txtPFName.Text.Trim() <> Me.큊퀨 Then
 
             Dim result As CustomDialogResults
-            result = MyMessage.Show(a.fn.퀦퀠(), Global.큕.퀭.쿾퀳, Me.Text, CustomDialogButtons.YesNoCancel, CustomDialogIcons.Question)
+            result = MyMessage.Show(a.fn.퀦퀠(), Global.큕.퀭.gstrApplicationName, Me.Text, CustomDialogButtons.YesNoCancel, CustomDialogIcons.Question)
 
             If result = CustomDialogResults.Cancel Then
 
@@ -790,7 +790,7 @@ Partial Public Class frmProfile
         If Me.txtPFName.Text.Trim() <> Me.큊퀨 Then
 
             Dim result As CustomDialogResults
-            result = MyMessage.Show(a.fn.퀦퀠(), Global.큕.퀭.쿾퀳, Me.Text, CustomDialogButtons.YesNoCancel, CustomDialogIcons.Question)
+            result = MyMessage.Show(a.fn.퀦퀠(), Global.큕.퀭.gstrApplicationName, Me.Text, CustomDialogButtons.YesNoCancel, CustomDialogIcons.Question)
 
             If result = CustomDialogResults.Cancel Then
 

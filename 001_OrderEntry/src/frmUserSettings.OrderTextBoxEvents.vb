@@ -45,7 +45,7 @@ Partial Public Class frmUserSettings
                 ' IsNumeric accepts decimals, and CLng rounds them. For example, 0.4 becomes 0 and
                 ' is rejected, while 0.6 becomes 1 and passes.
                 If CLng(큲.Text) <= 0 Then
-                    퀭.큕(Me, fn.큳큒(), 퀭.쿾퀳, MessageBoxIcon.None)
+                    퀭.큕(Me, fn.큳큒(), 퀭.gstrApplicationName, MessageBoxIcon.None)
                     큲.Focus()
                     큲.Text = fn.퀈()
                     Exit Sub
@@ -59,7 +59,7 @@ Partial Public Class frmUserSettings
                 ' Any result other than fn.큣큣() is treated as message text and shown to the user.
                 strResult = Utilities.UtilityValidateChar.ValidateVolume(큲.Text, fn.큳퀇(), Id, 0, False)
                 If strResult <> fn.큣큣() Then
-                    퀭.큕(Me, strResult, 퀭.쿾퀳, MessageBoxIcon.None)
+                    퀭.큕(Me, strResult, 퀭.gstrApplicationName, MessageBoxIcon.None)
                     큲.Focus()
                     큲.Text = fn.퀈()
                     Exit Sub
@@ -85,7 +85,7 @@ Partial Public Class frmUserSettings
 
             ' Zero and negative values are rejected before the volume check runs.
             If CLng(퀫큃.Text) <= 0 Then
-                퀭.큕(Me, fn.큳퀋(), 퀭.쿾퀳, MessageBoxIcon.None)
+                퀭.큕(Me, fn.큳퀋(), 퀭.gstrApplicationName, MessageBoxIcon.None)
                 퀫큃.Focus()
                 퀫큃.Text = fn.퀈()
                 Exit Sub
@@ -97,7 +97,7 @@ Partial Public Class frmUserSettings
             Dim strResult As String
             strResult = Utilities.UtilityValidateChar.ValidateVolume(퀫큃.Text, fn.큳퀇(), fn.큓큸(), 0, False)
             If strResult <> fn.큣큣() Then
-                퀭.큕(Me, fn.큳큗() & strResult, 퀭.쿾퀳, MessageBoxIcon.None)
+                퀭.큕(Me, fn.큳큗() & strResult, 퀭.gstrApplicationName, MessageBoxIcon.None)
                 퀫큃.Focus()
                 퀫큃.Text = fn.퀈()
                 Exit Sub
@@ -108,7 +108,7 @@ Partial Public Class frmUserSettings
             ' 퀫큃 may not exceed 큲. For example, 큲 = 100 with 퀫큃 = 150 is rejected, and 150 with
             ' 100 passes.
             If CLng(큲.Text) < CLng(퀫큃.Text) Then
-                퀭.큕(Me, fn.큳큅(), 퀭.쿾퀳, Me.Text, MessageBoxIcon.Information)
+                퀭.큕(Me, fn.큳큅(), 퀭.gstrApplicationName, Me.Text, MessageBoxIcon.Information)
                 퀫큃.Focus()
                 퀫큃.Text = fn.퀈()
                 Exit Sub
@@ -137,7 +137,7 @@ Partial Public Class frmUserSettings
             strResult = Utilities.UtilityValidateChar.ValidatePrice(퀵.Text, fn.큳퀞(), fn.큓큸, 2, False)
 
             If strResult <> fn.큣큣() Then
-                퀭.큕(Me, fn.큳쿿() & strResult, 퀭.쿾퀳, MessageBoxIcon.None)
+                퀭.큕(Me, fn.큳쿿() & strResult, 퀭.gstrApplicationName, MessageBoxIcon.None)
                 퀵.Focus()
                 퀵.Text = fn.퀈()
                 Exit Sub
@@ -146,7 +146,7 @@ Partial Public Class frmUserSettings
 
         If IsNumeric(퀵.Text) AndAlso IsNumeric(퀫큃.Text) Then
             If CLng(큲.Text) < CLng(퀫큃.Text) Then
-                퀭.큕(Me, fn.큳큅(), 퀭.쿾퀳, Me.Text, MessageBoxIcon.Information)
+                퀭.큕(Me, fn.큳큅(), 퀭.gstrApplicationName, Me.Text, MessageBoxIcon.Information)
                 퀵.Focus()
                 퀵.Text = fn.퀈()
                 Exit Sub
@@ -332,7 +332,7 @@ Partial Public Class frmUserSettings
         If IsNumeric(퀫퀏.Text) AndAlso 퀫퀏.Text.Length > 0 Then
             strResult = Utilities.UtilityValidateChar.ValidateVolume(퀫퀏.Text, fn.큳퀇(), Id, 0, False)
             If strResult <> fn.큣큣() Then
-                퀭.큕(Me, strResult, 퀭.쿾퀳, MessageBoxIcon.None)
+                퀭.큕(Me, strResult, 퀭.gstrApplicationName, MessageBoxIcon.None)
                 퀫퀏.Focus()
                 퀫퀏.Text = fn.퀈()
                 Exit Sub
@@ -501,7 +501,7 @@ Partial Public Class frmUserSettings
 
                 ' CInt throws on non-numeric text, so only whole numbers reach these checks.
                 If CInt(퀫큷.Text.Trim) < 0 Then
-                    퀭.큕(Me, fn.큳퀺(), 퀭.쿾퀳, Me.Text, MessageBoxIcon.Warning)
+                    퀭.큕(Me, fn.큳퀺(), 퀭.gstrApplicationName, Me.Text, MessageBoxIcon.Warning)
                     퀫큷.Text = fn.퀈()
                     퀫큷.Focus()
                     Exit Sub
@@ -509,7 +509,7 @@ Partial Public Class frmUserSettings
 
                 ' The accepted range is 0 through 4. For example, 4 is stored and 5 is rejected.
                 If CInt(퀫큷.Text.Trim) > 4 Then
-                    퀭.큕(Me, fn.큳큮(), 퀭.쿾퀳, Me.Text, MessageBoxIcon.Warning)
+                    퀭.큕(Me, fn.큳큮(), 퀭.gstrApplicationName, Me.Text, MessageBoxIcon.Warning)
                     퀫큷.Text = fn.퀈()
                     퀫큷.Focus()
                     Exit Sub

@@ -109,7 +109,7 @@ Namespace 큕
         ''' </summary>
         Public Sub 퀑()
             Try
-                If 퀔큋 Then
+                If gblnMulticastSetting Then
                     Try
                         큑()
                         큀()
@@ -137,7 +137,7 @@ Namespace 큕
         ''' </summary>
         Public Sub 큷()
             Try
-                If 퀔큋 Then
+                If gblnMulticastSetting Then
                     Try
                         큀()
                         ' GetProcessesByName expects the name without the ".exe" extension. It
@@ -183,11 +183,11 @@ Namespace 큕
 
         ''' <summary>
         ''' The Integer literals are converted to the String return type, so callers get "1" or "2".
-        ''' Contains is case-sensitive and tests the upper-cased 쿾퀳, so STAPONL matches only its
+        ''' Contains is case-sensitive and tests the upper-cased gstrApplicationName, so STAPONL matches only its
         ''' upper-case form.
         ''' </summary>
         Private Function 퀩() As String
-            If 쿾퀳.ToUpper.Contains(AppConstants.STAPONL) Then
+            If gstrApplicationName.ToUpper.Contains(AppConstants.STAPONL) Then
                 Return 1
             Else
                 Return 2

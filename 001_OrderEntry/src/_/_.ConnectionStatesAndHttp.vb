@@ -310,7 +310,7 @@ Partial Module 퀭
                 gobjSessionConnParameters.UserSecureHTTP = False
             End If
 
-            퀔큋 = CS.Multicast
+            gblnMulticastSetting = CS.Multicast
         Catch ex As Exception
             Infrastructure.Logger.WriteLog(a.fn.큪퀥() & ex.Message)
         Finally

@@ -10,7 +10,7 @@ Partial Module 퀭
     Public gobjSessionLoginDetails As Utilities.UtilitiesHelper.UtilityLoginDetails
     Public gobjFloatingOrderForm As frmFloatingOrder
     Public gobjFastOrderEntryPanel As frmFastOrderEntryPanel
-    Public 퀔큋 As Boolean
+    Public gblnMulticastSetting As Boolean
 
     Public gstrBroadcastModeSetting As String
     Public 퀿퀍 As SocketConnection.SocketHelper
@@ -20,21 +20,21 @@ Partial Module 퀭
 
 
 
-    Public 쿾퀳 As String
+    Public gstrApplicationName As String
     Public gblnFocusMWfrmBksSetting As Boolean
     Public gobjMultiLegMWForms As List(Of frmMultiLegMW)
     Public 퀚퀞 As Short
     #End Region
-    Public 퀎퀀 As List(Of cmpForm)
+    Public gobjRecentForms As List(Of cmpForm)
     ''' <summary>
     ''' Keys are form names. Each cmpForm's Tag holds its tab position, set by 퀀.
     ''' </summary>
-    Public 퀎큓 As Hashtable
-    Public 퀎퀂 As String
+    Public gobjTabFormsByName As Hashtable
+    Public gstrCurrentTabFormName As String
     ''' <summary>
     ''' Highest tab position assigned by 퀀.
     ''' </summary>
-    Public 퀎클 As Integer
+    Public gintLastTabIndex As Integer
     Public gblnShowAddScripControlSetting As Boolean
     Public gintThemeMinorB As Integer
     Public 퀿퀔 As Boolean
@@ -45,26 +45,26 @@ Partial Module 퀭
 
     Public Sub 퀘(Optional ByVal bIsFromCollection As Boolean = False)
         Dim bFound As Boolean = False
-        If 퀎퀀 IsNot Nothing Then
+        If gobjRecentForms IsNot Nothing Then
             Dim eIterator As New List(Of cmpForm)
-            eIterator.AddRange(퀎퀀)
+            eIterator.AddRange(gobjRecentForms)
             eIterator.Reverse()
-            ' The copy is reversed so the most recently added forms in 퀎퀀 are tried first without
-            ' reordering 퀎퀀 itself.
+            ' The copy is reversed so the most recently added forms in gobjRecentForms are tried first without
+            ' reordering gobjRecentForms itself.
             For Each item As cmpForm In eIterator
-                If item.Name = 퀎퀂 Then
+                If item.Name = gstrCurrentTabFormName Then
                     If item IsNot My.Forms.m_frmGrabAnalysis Then
                         If item IsNot Nothing AndAlso item.ToString() <> a.fn.큃큂() AndAlso item.Visible AndAlso item.Handle <> IntPtr.Zero Then
                             퀫(item.Handle)
                             bFound = True
-                            퀎퀂 = item.Name
+                            gstrCurrentTabFormName = item.Name
                             Return
                         End If
                     End If
                 End If
             Next
             ' Falls back to the owned forms. For the first owned form that passes the filters but
-            ' is not in 퀎퀀, the fast order panel gobjFastOrderEntryPanel takes priority over gobjFloatingOrderForm.
+            ' is not in gobjRecentForms, the fast order panel gobjFastOrderEntryPanel takes priority over gobjFloatingOrderForm.
             If bFound = False Then
                 Dim i As Short
                 ' With no owned forms iLast is -1 and the loop does not run.
@@ -72,10 +72,10 @@ Partial Module 퀭
                 For i = 0 To iLast
                     If gobjMDIWindow.OwnedForms(i) IsNot Nothing AndAlso gobjMDIWindow.OwnedForms(i).Visible AndAlso gobjMDIWindow.OwnedForms(i).Handle <> IntPtr.Zero Then
                         If gobjMDIWindow.OwnedForms(i).Text <> a.fn.퀽쿼() AndAlso gobjMDIWindow.OwnedForms(i).Text <> a.fn.퀽큵() Then
-                            If 퀎퀀 IsNot Nothing Then
-                                If 퀎퀀.Count > 0 Then
+                            If gobjRecentForms IsNot Nothing Then
+                                If gobjRecentForms.Count > 0 Then
                                     If gobjMDIWindow.OwnedForms(i).Name <> a.fn.퀽큃() AndAlso gobjMDIWindow.OwnedForms(i).Name <> a.fn.큃큂() AndAlso gobjMDIWindow.OwnedForms(i).Name <> a.fn.퀽퀵() Then
-                                        If 퀎퀀.Contains(CType(gobjMDIWindow.OwnedForms(i), cmpForm)) Then
+                                        If gobjRecentForms.Contains(CType(gobjMDIWindow.OwnedForms(i), cmpForm)) Then
                                             퀫(gobjMDIWindow.OwnedForms(i).Handle)
                                             bFound = True
                                             Return
@@ -98,9 +98,9 @@ Partial Module 퀭
                         End If
                     End If
                 Next
-                퀎퀂 = a.fn.퀈()
+                gstrCurrentTabFormName = a.fn.퀈()
             End If
-            ' Reached only when nothing above took the focus. When 퀎퀀 is Nothing the method does
+            ' Reached only when nothing above took the focus. When gobjRecentForms is Nothing the method does
             ' nothing at all.
             If gobjMDIWindow.ActiveMdiChild IsNot Nothing AndAlso gobjMDIWindow.ActiveMdiChild.Visible AndAlso gobjMDIWindow.ActiveMdiChild.Handle <> IntPtr.Zero Then
                 Logger.WriteLog(a.fn.퀽퀏() & gobjMDIWindow.ActiveMdiChild.Name)
@@ -123,25 +123,25 @@ Partial Module 퀭
             Dim bActivated As Boolean = False
             Dim iTabIndex As Integer = 0
             Dim bHidden As Boolean = False
-            If 퀎큓 IsNot Nothing AndAlso 퀎큓.Count > 0 Then
+            If gobjTabFormsByName IsNot Nothing AndAlso gobjTabFormsByName.Count > 0 Then
 
                 If bNextExpectedForm Then
-                    If 퀎퀂 <> a.fn.퀈() Then
+                    If gstrCurrentTabFormName <> a.fn.퀈() Then
                         ' Tag holds the tab position assigned by 퀀, and the wanted form is the one
-                        ' after the current. With no current form the search starts at 퀎클, the
+                        ' after the current. With no current form the search starts at gintLastTabIndex, the
                         ' last position.
-                        iTabIndex = CInt(CType(퀎큓(퀎퀂), cmpForm).Tag + 1)
+                        iTabIndex = CInt(CType(gobjTabFormsByName(gstrCurrentTabFormName), cmpForm).Tag + 1)
                     Else
-                        iTabIndex = 퀎클
+                        iTabIndex = gintLastTabIndex
                     End If
-                    If iTabIndex > 퀎클 Then
+                    If iTabIndex > gintLastTabIndex Then
                         If gobjMDIWindow.ActiveMdiChild IsNot Nothing Then
-                            For Each Formname As String In 퀎큓.Keys
-                                If CType(퀎큓(Formname), cmpForm).Tag = iTabIndex Then
-                                    If CType(퀎큓(Formname), cmpForm).Visible Then
-                                        퀎퀂 = CType(퀎큓(Formname), cmpForm).Name
-                                        If 퀎큓(Formname) IsNot Nothing AndAlso CType(퀎큓(Formname), cmpForm).Visible AndAlso CType(퀎큓(Formname), cmpForm).Handle <> IntPtr.Zero Then
-                                            퀫(CType(퀎큓(Formname), cmpForm).Handle)
+                            For Each Formname As String In gobjTabFormsByName.Keys
+                                If CType(gobjTabFormsByName(Formname), cmpForm).Tag = iTabIndex Then
+                                    If CType(gobjTabFormsByName(Formname), cmpForm).Visible Then
+                                        gstrCurrentTabFormName = CType(gobjTabFormsByName(Formname), cmpForm).Name
+                                        If gobjTabFormsByName(Formname) IsNot Nothing AndAlso CType(gobjTabFormsByName(Formname), cmpForm).Visible AndAlso CType(gobjTabFormsByName(Formname), cmpForm).Handle <> IntPtr.Zero Then
+                                            퀫(CType(gobjTabFormsByName(Formname), cmpForm).Handle)
                                             bHidden = False
                                         End If
                                     Else
@@ -149,15 +149,15 @@ Partial Module 퀭
                                     End If
                                 End If
                             Next
-                            If 퀎큓.Count = 1 Then
-                                퀎퀂 = a.fn.퀈()
+                            If gobjTabFormsByName.Count = 1 Then
+                                gstrCurrentTabFormName = a.fn.퀈()
                                 If gobjMDIWindow.ActiveMdiChild IsNot Nothing AndAlso gobjMDIWindow.ActiveMdiChild.Visible AndAlso gobjMDIWindow.ActiveMdiChild.Handle <> IntPtr.Zero Then
                                     퀫(gobjMDIWindow.ActiveMdiChild.Handle)
                                 Else
                                     퀫(gobjMDIWindow.Handle)
                                 End If
                             End If
-                            If Not bHidden AndAlso iTabIndex <= 퀎클 Then
+                            If Not bHidden AndAlso iTabIndex <= gintLastTabIndex Then
                                 Return False
                             Else
                                 iTabIndex = 1
@@ -169,19 +169,19 @@ Partial Module 퀭
                 Else
                     iTabIndex = 1
                 End If
-                For Each Formname As String In 퀎큓.Keys
-                    ' The name exclusions apply only while gblnFocusMWfrmBksSetting is True. Otherwise every entry in 퀎큓
+                For Each Formname As String In gobjTabFormsByName.Keys
+                    ' The name exclusions apply only while gblnFocusMWfrmBksSetting is True. Otherwise every entry in gobjTabFormsByName
                     ' takes part in cycling.
                     If Not ((Formname = a.fn.큃큂()) OrElse (Formname = a.fn.퀷퀊()) OrElse (Formname = a.fn.큰퀨()) OrElse (Formname = a.fn.큲큋()) OrElse (Formname = a.fn.큰퀥()) OrElse (Formname = a.fn.퀽큺()) OrElse (Formname = a.fn.퀽큲()) OrElse (Formname = a.fn.큰퀾())) OrElse Not gblnFocusMWfrmBksSetting Then
-                        If CType(퀎큓(Formname), cmpForm).Visible Then
+                        If CType(gobjTabFormsByName(Formname), cmpForm).Visible Then
                             bFound = True
                             ' When moving to the next form, the current one is skipped even if its
                             ' Tag matches, so focus cannot stay put.
-                            If CType(퀎큓(Formname), cmpForm).Tag = iTabIndex AndAlso (Formname <> 퀎퀂 OrElse bNextExpectedForm = False) Then
+                            If CType(gobjTabFormsByName(Formname), cmpForm).Tag = iTabIndex AndAlso (Formname <> gstrCurrentTabFormName OrElse bNextExpectedForm = False) Then
                                 'Show the form .
-                                If CType(퀎큓(Formname), cmpForm).Handle <> IntPtr.Zero Then
-                                    퀫(CType(퀎큓(Formname), cmpForm).Handle)
-                                    퀎퀂 = Formname
+                                If CType(gobjTabFormsByName(Formname), cmpForm).Handle <> IntPtr.Zero Then
+                                    퀫(CType(gobjTabFormsByName(Formname), cmpForm).Handle)
+                                    gstrCurrentTabFormName = Formname
                                     bActivated = True
                                     bFound = True
                                 Else
@@ -189,18 +189,18 @@ Partial Module 퀭
                                 End If
                                 Exit For
                             End If
-                        ElseIf CType(퀎큓(Formname), cmpForm).Tag = iTabIndex Then
+                        ElseIf CType(gobjTabFormsByName(Formname), cmpForm).Tag = iTabIndex Then
                             iTabIndex += 1
                             Dim sNextForm As String = a.fn.퀈()
-                            If iTabIndex > 퀎클 Then
+                            If iTabIndex > gintLastTabIndex Then
                                 iTabIndex = 1
                                 sNextForm = 퀫(iTabIndex)
                                 If sNextForm <> a.fn.퀈() Then
-                                    퀎퀂 = sNextForm
+                                    gstrCurrentTabFormName = sNextForm
                                 End If
 
-                                If 퀎큓(퀎퀂) IsNot Nothing Then
-                                    퀫(CType(퀎큓(퀎퀂), cmpForm).Handle)
+                                If gobjTabFormsByName(gstrCurrentTabFormName) IsNot Nothing Then
+                                    퀫(CType(gobjTabFormsByName(gstrCurrentTabFormName), cmpForm).Handle)
                                 Else
                                     If gobjMDIWindow.ActiveMdiChild IsNot Nothing AndAlso gobjMDIWindow.ActiveMdiChild.Visible AndAlso gobjMDIWindow.ActiveMdiChild.Handle <> IntPtr.Zero Then
                                         퀫(gobjMDIWindow.ActiveMdiChild.Handle)
@@ -213,20 +213,20 @@ Partial Module 퀭
 
                             sNextForm = 퀫(iTabIndex)
                             If sNextForm <> a.fn.퀈() Then
-                                퀎퀂 = sNextForm
+                                gstrCurrentTabFormName = sNextForm
                             Else
                                 iTabIndex = 1
                                 sNextForm = 퀫(iTabIndex)
 
                                 If sNextForm <> a.fn.퀈() Then
-                                    퀫(CType(퀎큓(sNextForm), cmpForm).Handle)
-                                    퀎퀂 = sNextForm
+                                    퀫(CType(gobjTabFormsByName(sNextForm), cmpForm).Handle)
+                                    gstrCurrentTabFormName = sNextForm
                                     Exit For
                                 End If
                             End If
 
-                            If 퀎큓(퀎퀂) IsNot Nothing Then
-                                퀫(CType(퀎큓(퀎퀂), cmpForm).Handle)
+                            If gobjTabFormsByName(gstrCurrentTabFormName) IsNot Nothing Then
+                                퀫(CType(gobjTabFormsByName(gstrCurrentTabFormName), cmpForm).Handle)
                             Else
                                 If gobjMDIWindow.ActiveMdiChild IsNot Nothing AndAlso gobjMDIWindow.ActiveMdiChild.Visible AndAlso gobjMDIWindow.ActiveMdiChild.Handle <> IntPtr.Zero Then
                                     퀫(gobjMDIWindow.ActiveMdiChild.Handle)
@@ -241,13 +241,13 @@ Partial Module 퀭
                 ' This second pass uses Activate instead of the handle, for when the first pass
                 ' activated nothing.
                 If bActivated = False Then
-                    For Each Formname As String In 퀎큓.Keys
+                    For Each Formname As String In gobjTabFormsByName.Keys
                         If Not ((Formname = a.fn.큃큂()) OrElse (Formname = a.fn.퀷퀊()) OrElse (Formname = a.fn.큰퀨()) OrElse (Formname = a.fn.큲큋()) OrElse (Formname = a.fn.큰퀥()) OrElse (Formname = a.fn.퀽큺()) OrElse (Formname = a.fn.퀽큲()) OrElse (Formname = a.fn.큰퀾())) OrElse Not gblnFocusMWfrmBksSetting Then
-                            If CType(퀎큓(Formname), cmpForm).Visible Then
-                                If CType(퀎큓(Formname), cmpForm).Tag = iTabIndex _
-                                    AndAlso (Formname <> 퀎퀂 OrElse bNextExpectedForm = False) Then
-                                    CType(퀎큓(Formname), cmpForm).Activate()
-                                    퀎퀂 = Formname
+                            If CType(gobjTabFormsByName(Formname), cmpForm).Visible Then
+                                If CType(gobjTabFormsByName(Formname), cmpForm).Tag = iTabIndex _
+                                    AndAlso (Formname <> gstrCurrentTabFormName OrElse bNextExpectedForm = False) Then
+                                    CType(gobjTabFormsByName(Formname), cmpForm).Activate()
+                                    gstrCurrentTabFormName = Formname
                                     bActivated = True
                                     bFound = True
                                     Exit For
@@ -261,8 +261,8 @@ Partial Module 퀭
                     ' Only a plain call, not a request for the next form, reactivates the current
                     ' form when nothing else was activated.
                     If bActivated = False AndAlso bNextExpectedForm = False Then
-                        If 퀎퀂 <> a.fn.퀈() Then
-                            CType(퀎큓(퀎퀂), cmpForm).Activate()
+                        If gstrCurrentTabFormName <> a.fn.퀈() Then
+                            CType(gobjTabFormsByName(gstrCurrentTabFormName), cmpForm).Activate()
                             bActivated = True
                         End If
                     End If
@@ -282,16 +282,16 @@ Partial Module 퀭
         ' Hashtable enumeration order is not tab order. When the form at eTabIndex is hidden, the
         ' index moves on mid-scan, and a form holding the new index is caught only if it comes
         ' later in the enumeration. The second pass below catches the rest.
-        For Each sKey As String In 퀎큓.Keys
-            If CType(퀎큓(sKey), cmpForm).Tag = eTabIndex Then
+        For Each sKey As String In gobjTabFormsByName.Keys
+            If CType(gobjTabFormsByName(sKey), cmpForm).Tag = eTabIndex Then
                 bTabFound = True
-                If CType(퀎큓(sKey), cmpForm).Visible Then
+                If CType(gobjTabFormsByName(sKey), cmpForm).Visible Then
                     sFormName = sKey
                     Return sFormName
                 Else
-                    ' Wraps against the table's Count, not 퀎클, so entries that got no tag widen
+                    ' Wraps against the table's Count, not gintLastTabIndex, so entries that got no tag widen
                     ' the range. With Count 5, index 3 moves to 4 and index 5 wraps to 1.
-                    If 퀎큓.Count > eTabIndex Then
+                    If gobjTabFormsByName.Count > eTabIndex Then
                         eTabIndex = eTabIndex + 1
                     Else
                         eTabIndex = 1
@@ -302,19 +302,19 @@ Partial Module 퀭
 
         If sFormName = a.fn.퀈() Then
             If bTabFound = False Then
-                If 퀎큓.Count > eTabIndex Then
+                If gobjTabFormsByName.Count > eTabIndex Then
                     eTabIndex = eTabIndex + 1
                 Else
                     eTabIndex = 1
                 End If
             End If
-            For Each sKey As String In 퀎큓.Keys
-                If CType(퀎큓(sKey), cmpForm).Tag = eTabIndex Then
-                    If CType(퀎큓(sKey), cmpForm).Visible Then
+            For Each sKey As String In gobjTabFormsByName.Keys
+                If CType(gobjTabFormsByName(sKey), cmpForm).Tag = eTabIndex Then
+                    If CType(gobjTabFormsByName(sKey), cmpForm).Visible Then
                         sFormName = sKey
                         Return sFormName
                     Else
-                        If 퀎큓.Count > eTabIndex Then
+                        If gobjTabFormsByName.Count > eTabIndex Then
                             eTabIndex = eTabIndex + 1
                         Else
                             eTabIndex = 1
@@ -355,19 +355,19 @@ Partial Module 퀭
     End Function
     ''' <summary>
     ''' With bIsFromCollection, this renumbers Tag from 1 upward in Hashtable enumeration order over
-    ''' the non-excluded forms, hidden ones included, and stores the top value in 퀎클. Three eligible
-    ''' forms give tags 1, 2, 3 and 퀎클 = 3. In that mode the result is always False. Without it, 퀎클
+    ''' the non-excluded forms, hidden ones included, and stores the top value in gintLastTabIndex. Three eligible
+    ''' forms give tags 1, 2, 3 and gintLastTabIndex = 3. In that mode the result is always False. Without it, gintLastTabIndex
     ''' is left as is and True means some non-excluded form is visible.
     ''' </summary>
     Public Function 퀀(Optional ByVal bIsFromCollection As Boolean = False) As Boolean
         Dim bfound As Boolean = False
         Dim itabIndex As Short = 0
-        If 퀎큓 IsNot Nothing AndAlso 퀎큓.Count > 0 Then
-            For Each Formname As String In 퀎큓.Keys
+        If gobjTabFormsByName IsNot Nothing AndAlso gobjTabFormsByName.Count > 0 Then
+            For Each Formname As String In gobjTabFormsByName.Keys
                 ' This exclusion list is shorter than the one in 퀈 and does not depend on gblnFocusMWfrmBksSetting, so
                 ' forms tagged here may still be skipped when cycling.
                 If Not ((Formname = a.fn.퀷퀊()) OrElse (Formname = a.fn.큰퀨()) OrElse (Formname = a.fn.큲큋()) OrElse (Formname = a.fn.큰퀥()) OrElse (Formname = a.fn.퀽큺()) OrElse (Formname = a.fn.퀽큲())) Then
-                    If CType(퀎큓(Formname), cmpForm).Visible Then
+                    If CType(gobjTabFormsByName(Formname), cmpForm).Visible Then
                         If Not bIsFromCollection Then
                             bfound = True
                             Exit For
@@ -375,13 +375,13 @@ Partial Module 퀭
                     End If
                     If bIsFromCollection Then
                         itabIndex += 1
-                        CType(퀎큓(Formname), cmpForm).Tag = itabIndex
+                        CType(gobjTabFormsByName(Formname), cmpForm).Tag = itabIndex
                     End If
                 End If
             Next
         End If
         If bIsFromCollection Then
-            퀎클 = itabIndex
+            gintLastTabIndex = itabIndex
         End If
         Return bfound
     End Function
@@ -478,7 +478,7 @@ Partial Module 퀭
             AddHandler AppDomain.CurrentDomain.UnhandledException, New UnhandledExceptionEventHandler(AddressOf 큕)
             Logger.WriteLog(a.fn.퀽퀰())
         Catch ex As Exception
-            MyMessage.Show(a.fn.퀽큊() + ex.Message, 쿾퀳, a.fn.퀎퀢(), CustomDialogIcons.Error)
+            MyMessage.Show(a.fn.퀽큊() + ex.Message, gstrApplicationName, a.fn.퀎퀢(), CustomDialogIcons.Error)
         End Try
 
         ' A failure in the setup block above does not stop this check.
@@ -487,7 +487,7 @@ Partial Module 퀭
             ' name is running. One instance gives a single entry and UBound 0. If the lookup
             ' throws, startup is allowed.
             If UBound(Process.GetProcessesByName(Process.GetCurrentProcess.ProcessName)) > 0 Then
-                MyMessage.Show(a.fn.퀽큰(), 쿾퀳, a.fn.퀎퀢(), CustomDialogIcons.Error)
+                MyMessage.Show(a.fn.퀽큰(), gstrApplicationName, a.fn.퀎퀢(), CustomDialogIcons.Error)
 
                 Return False
             End If
@@ -539,10 +539,10 @@ Partial Module 퀭
                 If IO.File.Exists(a.fn.퀽퀹()) Then
                     Shell(a.fn.퀽퀹(), AppWinStyle.NormalFocus, True)
                     If IO.File.Exists(Application.StartupPath & a.fn.퀽큶()) = False Then
-                        MyMessage.Show(a.fn.퀽퀌(), 쿾퀳, a.fn.퀽퀍(), CustomDialogIcons.Information)
+                        MyMessage.Show(a.fn.퀽퀌(), gstrApplicationName, a.fn.퀽퀍(), CustomDialogIcons.Information)
                         End
                     Else
-                        MyMessage.Show(a.fn.퀽퀦(), 쿾퀳, a.fn.퀽큎(), CustomDialogIcons.Information)
+                        MyMessage.Show(a.fn.퀽퀦(), gstrApplicationName, a.fn.퀽큎(), CustomDialogIcons.Information)
                         End
                     End If
                 End If
@@ -578,13 +578,13 @@ Partial Module 퀭
                 End If
 
 
-                ' Requests with these prefixes always take the split path below, even when 퀔큋 is
+                ' Requests with these prefixes always take the split path below, even when gblnMulticastSetting is
                 ' set.
                 If eTickData.StartsWith(a.fn.퀽퀆()) OrElse eTickData.StartsWith(a.fn.큪큠()) OrElse eTickData.StartsWith(a.fn.큨큡()) OrElse eTickData.StartsWith(a.fn.큨큳()) Then
                     eScriptWise = True
                 End If
 
-                If 퀔큋 AndAlso Not eScriptWise Then
+                If gblnMulticastSetting AndAlso Not eScriptWise Then
                     큕(eTickData, eScriptWiseN, EncloseRequired, IsThisMarketWatchScript)
 
                 Else

@@ -24,13 +24,13 @@ Partial Module 퀭
     ''' </summary>
     Private 퀔큪 As Integer
 
-    Public 퀔큫 As ServerSocket
+    Public gobjClientServerSocket As ServerSocket
     Public 퀎큖 As frmMultiLegMW_1
     ''' <summary>
     ''' Outgoing message queue. While it is Nothing, every message built in this module is dropped
     ''' without any log entry.
     ''' </summary>
-    Public 퀿큫 As Queue
+    Public gobjOutgoingMessageQueue As Queue
 
 
 
@@ -137,7 +137,7 @@ Partial Module 퀭
                 ' One message is queued per data row. The 5 ms pause after each one blocks the
                 ' caller, so 200 rows take at least one second.
                 objMessage = New MessageArrivedEventArgs(String.Join(a.fn.큄(), strMessage))
-                If (Not 퀿큫 Is Nothing) Then 퀿큫.Enqueue(objMessage)
+                If (Not gobjOutgoingMessageQueue Is Nothing) Then gobjOutgoingMessageQueue.Enqueue(objMessage)
                 Thread.Sleep(5)
 
             Next
@@ -232,7 +232,7 @@ Partial Module 퀭
 
                 Next
                 objMessage = New MessageArrivedEventArgs(String.Join(a.fn.큄(), strMessage))
-                If (Not 퀿큫 Is Nothing) Then 퀿큫.Enqueue(objMessage)
+                If (Not gobjOutgoingMessageQueue Is Nothing) Then gobjOutgoingMessageQueue.Enqueue(objMessage)
                 Thread.Sleep(5)
             Next
 
@@ -286,7 +286,7 @@ Partial Module 퀭
                 Next
 
                 objMessage = New MessageArrivedEventArgs(String.Join(a.fn.큄(), strMessage))
-                If (Not 퀿큫 Is Nothing) Then 퀿큫.Enqueue(objMessage)
+                If (Not gobjOutgoingMessageQueue Is Nothing) Then gobjOutgoingMessageQueue.Enqueue(objMessage)
                 Thread.Sleep(5)
 
             Next
@@ -304,7 +304,7 @@ Partial Module 퀭
         Dim ack As String
         ' Fields are joined with the same separator used for record messages.
         ack = a.fn.퀽퀱() & a_strConnectionID & a.fn.큄() & CStr(a_lOrderNum) & a.fn.큄() & CStr(a_iMessageLength) & a.fn.큄() & CStr(a_lScriptCode)
-        If (Not 퀿큫 Is Nothing) Then 퀿큫.Enqueue(New MessageArrivedEventArgs(ack))
+        If (Not gobjOutgoingMessageQueue Is Nothing) Then gobjOutgoingMessageQueue.Enqueue(New MessageArrivedEventArgs(ack))
     End Sub
 
 
@@ -370,9 +370,9 @@ Partial Module 퀭
                         ' The shared list is searched by intIndex here. The later branches index
                         ' it directly by gState.intIndex, which assumes list position equals
                         ' intIndex.
-                        For i As Integer = 0 To (퀔큫.gobjList.Count() - 1)
-                            If (퀔큫.gobjList.Item(i).intIndex = gState.intIndex) Then
-                                퀔큫.gobjList.Item(i).sTag = a.fn.퀽큙()
+                        For i As Integer = 0 To (gobjClientServerSocket.gobjList.Count() - 1)
+                            If (gobjClientServerSocket.gobjList.Item(i).intIndex = gState.intIndex) Then
+                                gobjClientServerSocket.gobjList.Item(i).sTag = a.fn.퀽큙()
                                 Exit For
                             End If
                         Next
@@ -384,9 +384,9 @@ Partial Module 퀭
                         큵(listData(3))
 
                     ElseIf (listData(0).Trim().ToUpper() = a.fn.퀽퀔()) Then
-                        For i As Integer = 0 To (퀔큫.gobjList.Count() - 1)
-                            If (퀔큫.gobjList.Item(i).intIndex = gState.intIndex) Then
-                                퀔큫.gobjList.Item(i).sTag = a.fn.퀽큙()
+                        For i As Integer = 0 To (gobjClientServerSocket.gobjList.Count() - 1)
+                            If (gobjClientServerSocket.gobjList.Item(i).intIndex = gState.intIndex) Then
+                                gobjClientServerSocket.gobjList.Item(i).sTag = a.fn.퀽큙()
                                 Exit For
                             End If
                         Next
@@ -398,18 +398,18 @@ Partial Module 퀭
                         큵(listData(3))
                     End If
                 ElseIf stMessageReceived.StartsWith(a.fn.퀽퀡()) Then
-                    퀔큫.gobjList.Item(gState.intIndex).sTag = a.fn.퀽퀡()
+                    gobjClientServerSocket.gobjList.Item(gState.intIndex).sTag = a.fn.퀽퀡()
 
                 ElseIf stMessageReceived.StartsWith(a.fn.퀽퀒()) Then
 
-                    퀔큫.gobjList.Item(gState.intIndex).sTag = a.fn.퀽퀒()
+                    gobjClientServerSocket.gobjList.Item(gState.intIndex).sTag = a.fn.퀽퀒()
                     Logger.WriteLog(a.fn.퀽큈() & gState.intIndex & stMessageReceived)
                 ElseIf stMessageReceived.StartsWith(a.fn.퀽큍()) Then
 
                     ' Only sets an initial state. An existing tag is never overwritten by this
                     ' message.
-                    If 퀔큫.gobjList.Item(gState.intIndex).sTag Is Nothing Then
-                        퀔큫.gobjList.Item(gState.intIndex).sTag = a.fn.퀽퀡()
+                    If gobjClientServerSocket.gobjList.Item(gState.intIndex).sTag Is Nothing Then
+                        gobjClientServerSocket.gobjList.Item(gState.intIndex).sTag = a.fn.퀽퀡()
 
                     End If
                 End If

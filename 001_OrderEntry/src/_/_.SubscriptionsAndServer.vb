@@ -308,16 +308,16 @@ Namespace 큕
         ''' </summary>
         Public Sub 큃(ByVal e As String)
 
-            If (Not String.IsNullOrEmpty(e)) AndAlso (Not 퀔큫 Is Nothing) Then
+            If (Not String.IsNullOrEmpty(e)) AndAlso (Not gobjClientServerSocket Is Nothing) Then
                 Dim sockList As SocketConnection.clsgList
-                sockList = 퀔큫.gobjList
+                sockList = gobjClientServerSocket.gobjList
                 Dim cnt As Integer
                 Dim objState As SocketConnection.clsgState
                 For cnt = 0 To sockList.Count - 1
                     objState = sockList.Item(cnt)
                     If (Not String.IsNullOrEmpty(objState.sTag)) Then
                         If objState.sTag.Trim.ToUpper = fn.퀽큙() Then
-                            Call 퀔큫.Send(e, objState.intIndex)
+                            Call gobjClientServerSocket.Send(e, objState.intIndex)
                         End If
                     End If
                 Next
@@ -329,34 +329,34 @@ Namespace 큕
 #Region "Server functions and helper methods [Treatment for KMT case specially for Block]"
 
         '-------------------------------- Functions to listen client requests --Used by both KMT and Block -------
-        Public 퀔퀥 As Integer
+        Public gintLastClientIndex As Integer
         Public 퀿큰 As System.Threading.Thread
 
         Public 쿾큖 As Object
         ''' <summary>
-        ''' Settings are read on every call, but the server is created only while 퀔큫 is Nothing.
+        ''' Settings are read on every call, but the server is created only while gobjClientServerSocket is Nothing.
         ''' Once it is set, later calls do nothing, even if Listen failed.
         ''' </summary>
         Public Sub 퀆()
             큠()
             Try
-                If 퀔큫 Is Nothing Then
-                    퀔큫 = New SocketConnection.ServerSocket(퀔큑, 퀔퀩)
+                If gobjClientServerSocket Is Nothing Then
+                    gobjClientServerSocket = New SocketConnection.ServerSocket(gstrClientServerIP, gintClientServerPort)
 
                     ' Handlers are attached before Listen so that events raised once listening
                     ' starts reach them.
-                    AddHandler 퀔큫.SocketListen, AddressOf 퀫
-                    AddHandler 퀔큫.SocketMessageDataReceive, AddressOf 큕
-                    AddHandler 퀔큫.SocketDisconnect, AddressOf 큕
-                    AddHandler 퀔큫.SocketError, AddressOf 퀵
+                    AddHandler gobjClientServerSocket.SocketListen, AddressOf 퀫
+                    AddHandler gobjClientServerSocket.SocketMessageDataReceive, AddressOf 큕
+                    AddHandler gobjClientServerSocket.SocketDisconnect, AddressOf 큕
+                    AddHandler gobjClientServerSocket.SocketError, AddressOf 퀵
 
-                    퀔큫.Listen(퀔큑, 퀔퀩)
+                    gobjClientServerSocket.Listen(gstrClientServerIP, gintClientServerPort)
 
                     ' The queue is recreated and wrapped with Queue.Synchronized before the thread
-                    ' starts. Other code should use the wrapper 퀿큫, not 퀿큧.
+                    ' starts. Other code should use the wrapper gobjOutgoingMessageQueue, not mobjInnerOutgoingMessageQueue.
                     If Not 퀿큰.ThreadState = Threading.ThreadState.SuspendRequested Then
-                        퀿큧 = New System.Collections.Queue
-                        퀿큫 = Queue.Synchronized(퀿큧)
+                        mobjInnerOutgoingMessageQueue = New System.Collections.Queue
+                        gobjOutgoingMessageQueue = Queue.Synchronized(mobjInnerOutgoingMessageQueue)
                         퀿큰.Start()
                     End If
                 End If
@@ -366,14 +366,14 @@ Namespace 큕
         End Sub
 
         ''' <summary>
-        ''' On a missing or malformed setting, the error is logged and 퀔큑 and 퀔퀩 keep their previous
+        ''' On a missing or malformed setting, the error is logged and gstrClientServerIP and gintClientServerPort keep their previous
         ''' values.
         ''' </summary>
         Private Sub 큠()
             Try
                 Dim asr As System.Configuration.AppSettingsReader = New System.Configuration.AppSettingsReader
-                퀔큑 = CType(asr.GetValue(fn.퀽큳(), GetType(System.String)), String)
-                퀔퀩 = CType(asr.GetValue(fn.퀽큪(), GetType(System.Int32)), Integer)
+                gstrClientServerIP = CType(asr.GetValue(fn.퀽큳(), GetType(System.String)), String)
+                gintClientServerPort = CType(asr.GetValue(fn.퀽큪(), GetType(System.Int32)), Integer)
             Catch ex As Exception
                 Infrastructure.Logger.WriteLog(fn.퀽퀽() & ex.Message)
             End Try
@@ -383,13 +383,13 @@ Namespace 큕
         End Sub
 
         Private Sub 큕(ByVal e As SocketConnection.clsgState)
-            퀔큫.DisconnectSocket(e.intIndex)
+            gobjClientServerSocket.DisconnectSocket(e.intIndex)
 
             ' Once no client is left connected, the server is closed and cleared, so the next call
             ' to 퀆 builds a new one.
-            If 퀔큫.ConnectedIndex < 0 Then
-                퀔큫.DisconnectSocket()
-                퀔큫 = Nothing
+            If gobjClientServerSocket.ConnectedIndex < 0 Then
+                gobjClientServerSocket.DisconnectSocket()
+                gobjClientServerSocket = Nothing
             End If
         End Sub
 
@@ -397,18 +397,18 @@ Namespace 큕
         ''' Only the latest connection's index is kept.
         ''' </summary>
         Private Sub 퀫(ByVal e As SocketConnection.clsgState)
-            퀔퀥 = e.intIndex
+            gintLastClientIndex = e.intIndex
             Infrastructure.Logger.WriteLog(fn.퀽큈() & e.intIndex)
         End Sub
 
         Public Function 쿾() As Boolean
             쿾 = False
-            If 퀔큫 IsNot Nothing Then
+            If gobjClientServerSocket IsNot Nothing Then
                 ' A client counts only if it is connected and its tag equals fn.퀽큙() exactly.
-                For intLoop As Integer = 0 To 퀔큫.gobjList.Count - 1
-                    If (퀔큫.gobjList.Item(intLoop) IsNot Nothing) Then
-                        If 퀔큫.gobjList.Item(intLoop).sTag IsNot Nothing AndAlso 퀔큫.gobjList.Item(intLoop).objSocket.Connected() = True Then
-                            If 퀔큫.gobjList.Item(intLoop).sTag = fn.퀽큙() Then
+                For intLoop As Integer = 0 To gobjClientServerSocket.gobjList.Count - 1
+                    If (gobjClientServerSocket.gobjList.Item(intLoop) IsNot Nothing) Then
+                        If gobjClientServerSocket.gobjList.Item(intLoop).sTag IsNot Nothing AndAlso gobjClientServerSocket.gobjList.Item(intLoop).objSocket.Connected() = True Then
+                            If gobjClientServerSocket.gobjList.Item(intLoop).sTag = fn.퀽큙() Then
                                 쿾 = True
                                 Exit Function
                             End If
@@ -447,11 +447,11 @@ Namespace 큕
 
         Public Function 퀚() As Boolean
             퀚 = False
-            If 퀔큫 IsNot Nothing Then
-                For intLoop As Integer = 0 To 퀔큫.gobjList.Count - 1
-                    If (퀔큫.gobjList.Item(intLoop) IsNot Nothing) Then
-                        If 퀔큫.gobjList.Item(intLoop).sTag IsNot Nothing AndAlso 퀔큫.gobjList.Item(intLoop).objSocket.Connected() = True Then
-                            If 퀔큫.gobjList.Item(intLoop).sTag = fn.퀽퀡() Then
+            If gobjClientServerSocket IsNot Nothing Then
+                For intLoop As Integer = 0 To gobjClientServerSocket.gobjList.Count - 1
+                    If (gobjClientServerSocket.gobjList.Item(intLoop) IsNot Nothing) Then
+                        If gobjClientServerSocket.gobjList.Item(intLoop).sTag IsNot Nothing AndAlso gobjClientServerSocket.gobjList.Item(intLoop).objSocket.Connected() = True Then
+                            If gobjClientServerSocket.gobjList.Item(intLoop).sTag = fn.퀽퀡() Then
                                 퀚 = True
                                 Exit Function
                             End If
@@ -472,15 +472,15 @@ Namespace 큕
         End Sub
         Private Sub 큺(ByVal s As String)
             Try
-                If 퀔큫 IsNot Nothing Then
+                If gobjClientServerSocket IsNot Nothing Then
 
                     ' An exception on one connection ends the loop, so later connections miss this
                     ' message; the error is only logged.
-                    For intLoop As Integer = 0 To 퀔큫.gobjList.Count - 1
-                        If (퀔큫.gobjList.Item(intLoop) IsNot Nothing) Then
-                            If 퀔큫.gobjList.Item(intLoop).sTag IsNot Nothing Then
-                                If 퀔큫.gobjList.Item(intLoop).sTag = fn.퀽큙() Then
-                                    Call 퀔큫.Send(s, 퀔큫.gobjList.Item(intLoop).intIndex)
+                    For intLoop As Integer = 0 To gobjClientServerSocket.gobjList.Count - 1
+                        If (gobjClientServerSocket.gobjList.Item(intLoop) IsNot Nothing) Then
+                            If gobjClientServerSocket.gobjList.Item(intLoop).sTag IsNot Nothing Then
+                                If gobjClientServerSocket.gobjList.Item(intLoop).sTag = fn.퀽큙() Then
+                                    Call gobjClientServerSocket.Send(s, gobjClientServerSocket.gobjList.Item(intLoop).intIndex)
                                 End If
                             End If
                         End If
@@ -614,18 +614,18 @@ Namespace 큕
 
         Public Sub 큲(ByVal e As String)
             Try
-                If 퀔큫 IsNot Nothing Then
+                If gobjClientServerSocket IsNot Nothing Then
 
                     ' Sends to clients whose tag is exactly fn.퀽퀡() or fn.퀽퀒(), with fn.큞퀨()
                     ' appended, and logs each send.
-                    For intLoop As Integer = 0 To 퀔큫.gobjList.Count - 1
-                        If (퀔큫.gobjList.Item(intLoop) IsNot Nothing) Then
-                            If 퀔큫.gobjList.Item(intLoop).sTag IsNot Nothing Then
-                                If 퀔큫.gobjList.Item(intLoop).sTag = fn.퀽퀡() Then
-                                    Call 퀔큫.Send(e & fn.큞퀨(), 퀔큫.gobjList.Item(intLoop).intIndex)
+                    For intLoop As Integer = 0 To gobjClientServerSocket.gobjList.Count - 1
+                        If (gobjClientServerSocket.gobjList.Item(intLoop) IsNot Nothing) Then
+                            If gobjClientServerSocket.gobjList.Item(intLoop).sTag IsNot Nothing Then
+                                If gobjClientServerSocket.gobjList.Item(intLoop).sTag = fn.퀽퀡() Then
+                                    Call gobjClientServerSocket.Send(e & fn.큞퀨(), gobjClientServerSocket.gobjList.Item(intLoop).intIndex)
                                     Infrastructure.Logger.WriteLog(fn.퀽큹() & e)
-                                ElseIf 퀔큫.gobjList.Item(intLoop).sTag = fn.퀽퀒() Then
-                                    Call 퀔큫.Send(e & fn.큞퀨(), 퀔큫.gobjList.Item(intLoop).intIndex)
+                                ElseIf gobjClientServerSocket.gobjList.Item(intLoop).sTag = fn.퀽퀒() Then
+                                    Call gobjClientServerSocket.Send(e & fn.큞퀨(), gobjClientServerSocket.gobjList.Item(intLoop).intIndex)
                                     Infrastructure.Logger.WriteLog(fn.퀽퀝() & e)
                                 End If
                             End If
@@ -641,10 +641,10 @@ Namespace 큕
 
         '*** For Socket Handlers ***
 
-        Private 퀿큧 As System.Collections.Queue
+        Private mobjInnerOutgoingMessageQueue As System.Collections.Queue
 
-        Public 퀔큑 As String 'For Socket creation
-        Public 퀔퀩 As Integer    'For Socket creation
+        Public gstrClientServerIP As String 'For Socket creation
+        Public gintClientServerPort As Integer    'For Socket creation
 
     End Module
 End Namespace

@@ -420,7 +420,7 @@ Partial Public Class frmListBankTransactions
                     ' The reader is created once, on first use, so its connection handler is
                     ' attached only once.
                     If 퀡퀖 Is Nothing Then
-                        퀡퀖 = New LocalDb.ScreenSQL(Global.큕.퀭.gobjSessionLoginDetails.UserId, Constants.ScreenConstants.SCREEN_LIST_ORDER, Global.큕.퀭.퀚퀚, Global.큕.퀭.gobjUserSettingsSqlConn)
+                        퀡퀖 = New LocalDb.ScreenSQL(Global.큕.퀭.gobjSessionLoginDetails.UserId, Constants.ScreenConstants.SCREEN_LIST_ORDER, Global.큕.퀭.gobjScreensSqlConn, Global.큕.퀭.gobjUserSettingsSqlConn)
                         AddHandler 퀡퀖.GetDatabaseConnection, AddressOf Me.GetLocalDbReference
                         퀡퀖.NameLocationMap = 퀡퀱 'Note: At the time of initializing we need to sent NameLocationMap for both the cases. If Security has same Location , then ImportBook for Security can by pass
                     End If
@@ -516,7 +516,7 @@ Partial Public Class frmListBankTransactions
                 End If
                 If Global.큕.퀭.퀎퀍 OrElse Global.큕.퀭.퀎퀌 Then
                     If 퀡큋 Is Nothing Then
-                        퀡큋 = New LocalDb.ScreenSQL(Global.큕.퀭.gobjSessionLoginDetails.UserId, Constants.ScreenConstants.SCREEN_LIST_TRADES, Global.큕.퀭.퀚퀚, Global.큕.퀭.gobjUserSettingsSqlConn)
+                        퀡큋 = New LocalDb.ScreenSQL(Global.큕.퀭.gobjSessionLoginDetails.UserId, Constants.ScreenConstants.SCREEN_LIST_TRADES, Global.큕.퀭.gobjScreensSqlConn, Global.큕.퀭.gobjUserSettingsSqlConn)
                         AddHandler 퀡큋.GetDatabaseConnection, AddressOf OpenDefaultSettingsTable
                         퀡큋.NameLocationMap = 퀡퀄 'Note: At the time of initializing we need to sent NameLocationMap for both the cases. If Security has same Location , then ImportBook for Security can by pass
                     End If

@@ -427,7 +427,7 @@ Partial Public Class frmListTrades
         lblTitle.BackColor = Color.Transparent
         lblTitle.Dock = DockStyle.Left
         lblTitle.Font = New Font(a.fn.쿼(), 8.25F, FontStyle.Italic, GraphicsUnit.Point, CByte(0))
-        lblTitle.ForeColor = Color.FromArgb(CInt(CByte(Global.큕.퀭.퀎퀊)), CInt(CByte(Global.큕.퀭.퀎퀥)), CInt(CByte(Global.큕.퀭.퀎퀨)))
+        lblTitle.ForeColor = Color.FromArgb(CInt(CByte(Global.큕.퀭.gintThemeFontR)), CInt(CByte(Global.큕.퀭.gintThemeFontG)), CInt(CByte(Global.큕.퀭.gintThemeFontB)))
         lblTitle.Location = New Point(650, 0)
         lblTitle.Name = a.fn.큞큟()
         lblTitle.Size = New Size(331, 13)

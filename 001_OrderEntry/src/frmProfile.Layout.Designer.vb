@@ -801,7 +801,7 @@ Partial Class frmProfile
         '
         Me.chkPasswordNCreate.BackColor = System.Drawing.SystemColors.Control
         Me.chkPasswordNCreate.Font = New System.Drawing.Font(a.fn.쿼(), 8.25!)
-        Me.chkPasswordNCreate.ForeColor = System.Drawing.Color.FromArgb(CType(CType(Global.큕.퀭.퀎퀊, Byte), Integer), CType(CType(Global.큕.퀭.퀎퀥, Byte), Integer), CType(CType(Global.큕.퀭.퀎퀨, Byte), Integer))
+        Me.chkPasswordNCreate.ForeColor = System.Drawing.Color.FromArgb(CType(CType(Global.큕.퀭.gintThemeFontR, Byte), Integer), CType(CType(Global.큕.퀭.gintThemeFontG, Byte), Integer), CType(CType(Global.큕.퀭.gintThemeFontB, Byte), Integer))
         Me.chkPasswordNCreate.Location = New System.Drawing.Point(344, 200)
         Me.chkPasswordNCreate.Name = a.fn.퀍쿻()
         Me.chkPasswordNCreate.Size = New System.Drawing.Size(128, 16)

@@ -21,11 +21,11 @@ Partial Module 퀭
 
         Try
             If 퀿큹 Then Exit Sub
-            If 퀚퀚 Is Nothing Then
-                Utilities.LocalDbUtilitySQL.OpenDatabase(퀚퀚, a.fn.큰퀸(), a.fn.퀈())
+            If gobjScreensSqlConn Is Nothing Then
+                Utilities.LocalDbUtilitySQL.OpenDatabase(gobjScreensSqlConn, a.fn.큰퀸(), a.fn.퀈())
             Else
-                If 퀚퀚.State = ConnectionState.Closed Then
-                    퀚퀚.Open()
+                If gobjScreensSqlConn.State = ConnectionState.Closed Then
+                    gobjScreensSqlConn.Open()
                 End If
             End If
         Catch ex As Exception
@@ -256,9 +256,9 @@ Partial Module 퀭
             Dim Theme_FontStr As String()
             ' The font string needs at least three integers separated by "|".
             Theme_FontStr = Theme_Ts.StrThemeFontRGBs.Split("|"c)
-            퀎퀊 = CInt(Theme_FontStr(0).ToString)
-            퀎퀥 = CInt(Theme_FontStr(1).ToString)
-            퀎퀨 = CInt(Theme_FontStr(2).ToString)
+            gintThemeFontR = CInt(Theme_FontStr(0).ToString)
+            gintThemeFontG = CInt(Theme_FontStr(1).ToString)
+            gintThemeFontB = CInt(Theme_FontStr(2).ToString)
         Catch ex As Exception
             Infrastructure.Logger.WriteLog(a.fn.큪퀊() & ex.Message)
         Finally

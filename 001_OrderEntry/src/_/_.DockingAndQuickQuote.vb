@@ -357,11 +357,11 @@ Partial Module 퀭
                 ' the manager held no content before.
                 dockManager.Contents(0).Docked = True
                 dockManager.BackColor = (System.Drawing.Color.FromArgb(gintThemeMajorGrade1R, gintThemeMajorGrade1G, gintThemeMajorGrade1B))
-                dockManager.InactiveTextColor = (System.Drawing.Color.FromArgb(퀎퀊, 퀎퀥, 퀎퀨))
+                dockManager.InactiveTextColor = (System.Drawing.Color.FromArgb(gintThemeFontR, gintThemeFontG, gintThemeFontB))
 
-                dockManager.ActiveTextColor = (System.Drawing.Color.FromArgb(퀎퀊, 퀎퀥, 퀎퀨))
-                dockManager.Container.ForeColor = (Color.FromArgb(퀎퀊, 퀎퀥, 퀎퀨))
-                dockManager.InnerControl.ForeColor = (Color.FromArgb(퀎퀊, 퀎퀥, 퀎퀨))
+                dockManager.ActiveTextColor = (System.Drawing.Color.FromArgb(gintThemeFontR, gintThemeFontG, gintThemeFontB))
+                dockManager.Container.ForeColor = (Color.FromArgb(gintThemeFontR, gintThemeFontG, gintThemeFontB))
+                dockManager.InnerControl.ForeColor = (Color.FromArgb(gintThemeFontR, gintThemeFontG, gintThemeFontB))
 
                 ' The handlers are added on every call, so calling this again for the same manager
                 ' attaches them again.
@@ -383,7 +383,7 @@ Partial Module 퀭
                 End If
                 Dim content As New Crownwood.Magic.Docking.Content(dockManager)
                 content.Control = panel
-                content.Control.ForeColor = (Color.FromArgb(퀎퀊, 퀎퀥, 퀎퀨))
+                content.Control.ForeColor = (Color.FromArgb(gintThemeFontR, gintThemeFontG, gintThemeFontB))
                 content.Title = title
                 content.FullTitle = title
                 content.CloseButton = False
@@ -397,10 +397,10 @@ Partial Module 퀭
                 dockManager.AddContentToWindowContent(content, 퀚큢)
                 dockManager.Contents(0).Docked = True
                 dockManager.BackColor = (System.Drawing.Color.FromArgb(gintThemeMajorGrade1R, gintThemeMajorGrade1G, gintThemeMajorGrade1B))
-                dockManager.ActiveTextColor = (System.Drawing.Color.FromArgb(퀎퀊, 퀎퀥, 퀎퀨))
-                dockManager.InactiveTextColor = (System.Drawing.Color.FromArgb(퀎퀊, 퀎퀥, 퀎퀨))
-                dockManager.Container.ForeColor = (Color.FromArgb(퀎퀊, 퀎퀥, 퀎퀨))
-                dockManager.InnerControl.ForeColor = (Color.FromArgb(퀎퀊, 퀎퀥, 퀎퀨))
+                dockManager.ActiveTextColor = (System.Drawing.Color.FromArgb(gintThemeFontR, gintThemeFontG, gintThemeFontB))
+                dockManager.InactiveTextColor = (System.Drawing.Color.FromArgb(gintThemeFontR, gintThemeFontG, gintThemeFontB))
+                dockManager.Container.ForeColor = (Color.FromArgb(gintThemeFontR, gintThemeFontG, gintThemeFontB))
+                dockManager.InnerControl.ForeColor = (Color.FromArgb(gintThemeFontR, gintThemeFontG, gintThemeFontB))
                 AddHandler dockManager.ContextMenu, AddressOf OnDockingContextMenu
                 AddHandler dockManager.ContentHiding, AddressOf OnContentHiding
                 퀚큢 = Nothing

@@ -139,32 +139,32 @@ Partial Module 퀭
             '****************** STATUS STRIP **************
 
 
-            퀔클 = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.SetBlankBackOfficeId, False)
+            gblnSetBlankBackOfficeIdSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.SetBlankBackOfficeId, False)
             gblnUseColoredReportsSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.UseColoredReports, False)
             ' One stored flag drives colouring in all three list implementations.
             InheritedList.InheritedList.USE_COLORS = gblnUseColoredReportsSetting
             InheritedList.InheritedVirtualListfast.USE_COLORS = gblnUseColoredReportsSetting
             FasTradeListview.ObjectListView.UseColor = gblnUseColoredReportsSetting
             '====Setting for Order Reentry 
-            퀔큸 = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.AlwaysOpenAllInNetPos, 0)
-            퀔퀟 = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.AlwaysOpenAllInOrdEntry, 0)
+            gblnAlwaysOpenAllInNetPosSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.AlwaysOpenAllInNetPos, 0)
+            gblnAlwaysOpenAllInOrdEntrySetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.AlwaysOpenAllInOrdEntry, 0)
             '====Setting for Alert
-            퀔큶 = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.SixLakhSeriesAlert, 0)
-            퀔퀹 = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.ScripCode5LakhPrefix, 0)
+            gblnSixLakhSeriesAlertSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.SixLakhSeriesAlert, 0)
+            gblnScripCode5LakhPrefixSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.ScripCode5LakhPrefix, 0)
             '====Setting for Defaut focus in Order Entry 
-            퀔퀌 = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.OADefFocusNo, 1)
-            퀔퀍 = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.CloseOnSubmit, 1)
-            퀔퀦 = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.EnableDPRCheck, 0)
+            gblnOADefFocusNoSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.OADefFocusNo, 1)
+            gblnCloseOnSubmitSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.CloseOnSubmit, 1)
+            gblnEnableDPRCheckSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.EnableDPRCheck, 0)
             gblnBeepOnRejectSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.BeepOnReject, 0)
-            쿾퀃 = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.IsOrdBkOwnOnF3, 0)
-            쿾퀼 = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.IsTrdBkOwnOnF8, 0)
-            쿾큷 = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.IsDefProInAuction, 1)
+            gblnIsOrdBkOwnOnF3Setting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.IsOrdBkOwnOnF3, 0)
+            gblnIsTrdBkOwnOnF8Setting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.IsTrdBkOwnOnF8, 0)
+            gblnIsDefProInAuctionSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.IsDefProInAuction, 1)
             '====Setting for filter Timeout
             gintFilterTimeOutSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.FilterTimeOutSetting, 200)
-            쿾큀 = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.IsOrderQtyBlnkOnOpen, 0)
-            쿾퀑 = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.IsDisableSymInOrdEntry, 1)
+            gblnIsOrderQtyBlnkOnOpenSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.IsOrderQtyBlnkOnOpen, 0)
+            gblnIsDisableSymInOrdEntrySetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.IsDisableSymInOrdEntry, 1)
             gstrListViewFontSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.ListViewColor, 퀚큺)
-            퀔큱 = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.RetainLastOrdDetailsOnSubmit, 0)
+            gblnRetainLastOrdDetailsOnSubmitSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.RetainLastOrdDetailsOnSubmit, 0)
             ' ''=========================================================================
             If String.IsNullOrWhiteSpace(gstrListViewFontSetting) = False Then
                 ' The value is read as "font name,size,style code", for example "Arial,9,1" gives
@@ -256,7 +256,7 @@ Partial Module 퀭
             MultiLegMW.MWRef.ShowSymbolColor = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.ShowSymbolColor, False)
 
             '''''''
-            퀔큰 = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.DefaultIndices, 퀿큺)
+            gstrDefaultIndicesSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.DefaultIndices, 퀿큺)
 
             gblnResizeMainWindowSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.ResizeMainWindow, False)
 
@@ -292,11 +292,11 @@ Partial Module 퀭
 
             ' The alert controller and its notification collection are created only once. This
             ' guard stops a second call from attaching the CollectionChanged handler twice.
-            If 쿾큑 Is Nothing Then
-                쿾큑 = New UserAlertsController
-                쿾퀩 = New ObjectModel.ObservableCollection(Of UserAlertHitNotification)
+            If gobjSessionUserAlerts Is Nothing Then
+                gobjSessionUserAlerts = New UserAlertsController
+                gobjSessionUserAlertHits = New ObjectModel.ObservableCollection(Of UserAlertHitNotification)
                 ' Each change to the hit-notification collection is routed to AlertHitCollectionChanged.
-                AddHandler 쿾퀩.CollectionChanged, AddressOf AlertHitCollectionChanged
+                AddHandler gobjSessionUserAlertHits.CollectionChanged, AddressOf AlertHitCollectionChanged
             End If
 
         Catch ex As Exception

@@ -104,7 +104,7 @@ Namespace 큕
                 gblnDownloadClientMasterOnLoginSetting = UserSettingsSQL.GetValueFromKey(gobjUserSettingsSqlConn, UserSettingsSQL.DownloadClientMasterOnLogin, CStr(True))
                 gstrTimeInStatusStripForeGroundColorSetting = UserSettingsSQL.GetValueFromKey(gobjUserSettingsSqlConn, UserSettingsSQL.TimeInStatusStripForeGroundColor, "")
                 gstrTimeInStatusStripBackGroundColorSetting = UserSettingsSQL.GetValueFromKey(gobjUserSettingsSqlConn, UserSettingsSQL.TimeInStatusStripBackGroundColor, "")
-                퀔클 = UserSettingsSQL.GetValueFromKey(gobjUserSettingsSqlConn, UserSettingsSQL.SetBlankBackOfficeId, False)
+                gblnSetBlankBackOfficeIdSetting = UserSettingsSQL.GetValueFromKey(gobjUserSettingsSqlConn, UserSettingsSQL.SetBlankBackOfficeId, False)
                 gblnUseColoredReportsSetting = UserSettingsSQL.GetValueFromKey(gobjUserSettingsSqlConn, UserSettingsSQL.UseColoredReports, False)
                 ' The same flag is pushed to all three list types so they colour alike.
                 InheritedList.InheritedList.USE_COLORS = gblnUseColoredReportsSetting
@@ -194,7 +194,7 @@ Namespace 큕
                 gobjMDIWindow.퀎().Visible = Not TradeTickerSettings.ShowTradeTicker
 
                 MultiLegMW.MWRef.ShowSymbolColor = UserSettingsSQL.GetValueFromKey(gobjUserSettingsSqlConn, UserSettingsSQL.ShowSymbolColor, CStr(False))
-                퀔큰 = UserSettingsSQL.GetValueFromKey(gobjUserSettingsSqlConn, UserSettingsSQL.DefaultIndices, "")
+                gstrDefaultIndicesSetting = UserSettingsSQL.GetValueFromKey(gobjUserSettingsSqlConn, UserSettingsSQL.DefaultIndices, "")
 
                 gblnResizeMainWindowSetting = UserSettingsSQL.GetValueFromKey(gobjUserSettingsSqlConn, UserSettingsSQL.ResizeMainWindow, CStr(False))
 
@@ -226,22 +226,22 @@ Namespace 큕
                     GUI.FormDetails.WindowsLocationAndSize = Nothing
                 End If
 
-                퀔큸 = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.AlwaysOpenAllInNetPos, CStr(0))
-                퀔퀟 = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.AlwaysOpenAllInOrdEntry, CStr(0))
-                퀔큶 = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.SixLakhSeriesAlert, CStr(0))
-                퀔퀹 = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.ScripCode5LakhPrefix, CStr(1))
-                퀔퀌 = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.OADefFocusNo, CStr(1))
-                퀔퀍 = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.CloseOnSubmit, CStr(1))
-                퀔퀦 = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.EnableDPRCheck, CStr(1))
-                쿾퀃 = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.IsOrdBkOwnOnF3, CStr(0))
-                쿾퀼 = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.IsTrdBkOwnOnF8, CStr(0))
-                쿾큷 = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.IsDefProInAuction, CStr(1))
+                gblnAlwaysOpenAllInNetPosSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.AlwaysOpenAllInNetPos, CStr(0))
+                gblnAlwaysOpenAllInOrdEntrySetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.AlwaysOpenAllInOrdEntry, CStr(0))
+                gblnSixLakhSeriesAlertSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.SixLakhSeriesAlert, CStr(0))
+                gblnScripCode5LakhPrefixSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.ScripCode5LakhPrefix, CStr(1))
+                gblnOADefFocusNoSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.OADefFocusNo, CStr(1))
+                gblnCloseOnSubmitSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.CloseOnSubmit, CStr(1))
+                gblnEnableDPRCheckSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.EnableDPRCheck, CStr(1))
+                gblnIsOrdBkOwnOnF3Setting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.IsOrdBkOwnOnF3, CStr(0))
+                gblnIsTrdBkOwnOnF8Setting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.IsTrdBkOwnOnF8, CStr(0))
+                gblnIsDefProInAuctionSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.IsDefProInAuction, CStr(1))
                 gintFilterTimeOutSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.FilterTimeOutSetting, CStr(200))
 
-                쿾큀 = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.IsOrderQtyBlnkOnOpen, CStr(0))
-                쿾퀑 = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.IsDisableSymInOrdEntry, CStr(1))
+                gblnIsOrderQtyBlnkOnOpenSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.IsOrderQtyBlnkOnOpen, CStr(0))
+                gblnIsDisableSymInOrdEntrySetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.IsDisableSymInOrdEntry, CStr(1))
 
-                퀔큱 = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.RetainLastOrdDetailsOnSubmit, CStr(0))
+                gblnRetainLastOrdDetailsOnSubmitSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.RetainLastOrdDetailsOnSubmit, CStr(0))
 
 
             Catch ex As Exception

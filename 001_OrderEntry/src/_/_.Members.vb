@@ -42,9 +42,9 @@ Partial Friend Module 퀭
     Public gintThemeMajorGrade2R As Integer
     Public gintThemeMajorGrade2G As Integer
     Public gintThemeMajorGrade2B As Integer
-    Public 퀎퀊 As Integer
-    Public 퀎퀥 As Integer
-    Public 퀎퀨 As Integer
+    Public gintThemeFontR As Integer
+    Public gintThemeFontG As Integer
+    Public gintThemeFontB As Integer
     Public gintThemeMinorR As Integer
     Public gintThemeMinorG As Integer
     Public gintThemeMajorGrade1R As Integer
@@ -54,21 +54,21 @@ Partial Friend Module 퀭
 
 #Region "The user's settings"
     Public 퀚큺 As String
-    Public 퀔클 As Boolean
-    Public 퀔큸 As Boolean
-    Public 퀔퀟 As Boolean
-    Public 퀔큶 As Boolean
-    Public 퀔퀹 As Boolean
-    Public 퀔퀌 As Boolean
-    Public 퀔퀍 As Boolean
-    Public 퀔퀦 As Boolean
-    Public 쿾퀃 As Boolean
-    Public 쿾퀼 As Boolean
-    Public 쿾큷 As Boolean
-    Public 쿾큀 As Boolean
-    Public 쿾퀑 As Boolean
-    Public 퀔큱 As Boolean
-    Public 퀔큰 As String
+    Public gblnSetBlankBackOfficeIdSetting As Boolean
+    Public gblnAlwaysOpenAllInNetPosSetting As Boolean
+    Public gblnAlwaysOpenAllInOrdEntrySetting As Boolean
+    Public gblnSixLakhSeriesAlertSetting As Boolean
+    Public gblnScripCode5LakhPrefixSetting As Boolean
+    Public gblnOADefFocusNoSetting As Boolean
+    Public gblnCloseOnSubmitSetting As Boolean
+    Public gblnEnableDPRCheckSetting As Boolean
+    Public gblnIsOrdBkOwnOnF3Setting As Boolean
+    Public gblnIsTrdBkOwnOnF8Setting As Boolean
+    Public gblnIsDefProInAuctionSetting As Boolean
+    Public gblnIsOrderQtyBlnkOnOpenSetting As Boolean
+    Public gblnIsDisableSymInOrdEntrySetting As Boolean
+    Public gblnRetainLastOrdDetailsOnSubmitSetting As Boolean
+    Public gstrDefaultIndicesSetting As String
     Public 퀿큺 As String
     Public 퀔퀯 As String
     Public DelayInScripSearch As Long = 2
@@ -90,8 +90,8 @@ Partial Friend Module 퀭
     Public gobjScripAddForm As frmScripAdd
     Public gobjScripAddNewForm As frmScripAddNew
     Public gobjIndicesForm As frmIndices
-    Public 쿾큑 As UserAlertsController
-    Public 쿾퀩 As ObjectModel.ObservableCollection(Of UserAlertHitNotification)
+    Public gobjSessionUserAlerts As UserAlertsController
+    Public gobjSessionUserAlertHits As ObjectModel.ObservableCollection(Of UserAlertHitNotification)
     Public 퀚큢 As Crownwood.Magic.Docking.WindowContent
     ''' <summary>The state of one ticker strip: whether it is shown.</summary>
     Public Structure TickerState

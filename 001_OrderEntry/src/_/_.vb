@@ -10,9 +10,9 @@ Partial Friend Module 퀭
     Public gobjSessionScript As Utilities.UtilitiesHelper.UtilityScript
     Public 쿾퀺 As Boolean
     Public 퀚퀍 As SqlClient.SqlConnection
-    Public 퀚퀚 As SqlClient.SqlConnection
+    Public gobjScreensSqlConn As SqlClient.SqlConnection
     Public gobjMDIWindow As frmMDI
-    Public 퀎퀯 As Finisar.SQLite.SQLiteConnection
+    Public gobjScreensSQLiteConn As Finisar.SQLite.SQLiteConnection
     Public 퀎퀌 As Boolean
     Public 퀎퀍 As Boolean
     Public gobjDataForStocks As DataForStocks.GetDataForStocks
@@ -218,9 +218,9 @@ Partial Friend Module 퀭
         Try
             If strFileMissingList.Trim.Length > 0 Then Return False
             If 큸() Then
-                If Not 퀎퀯 Is Nothing Then
-                    If Not Utilities.LocalDbUtility.DoesTableExist(Constants.General.TABLE_SCREENS, 퀎퀯) Then strFileMissingList = strFileMissingList & 큪큭() & Constants.General.TABLE_SCREENS
-                    If Not Utilities.LocalDbUtility.DoesTableExist(Constants.General.TABLE_SCREEN_FIELDS, 퀎퀯) Then strFileMissingList = strFileMissingList _
+                If Not gobjScreensSQLiteConn Is Nothing Then
+                    If Not Utilities.LocalDbUtility.DoesTableExist(Constants.General.TABLE_SCREENS, gobjScreensSQLiteConn) Then strFileMissingList = strFileMissingList & 큪큭() & Constants.General.TABLE_SCREENS
+                    If Not Utilities.LocalDbUtility.DoesTableExist(Constants.General.TABLE_SCREEN_FIELDS, gobjScreensSQLiteConn) Then strFileMissingList = strFileMissingList _
 & 퀽큕() & Constants.General.TABLE_SCREEN_FIELDS
 
                 End If
@@ -368,18 +368,18 @@ Partial Friend Module 퀭
     ''' </summary>
     Public Function 퀯() As Boolean
         Try
-            If 퀚퀚 Is Nothing Then
-                Utilities.LocalDbUtilitySQL.OpenDatabase(퀚퀚, Constants.General.DATABASE_SCREENS, False)
+            If gobjScreensSqlConn Is Nothing Then
+                Utilities.LocalDbUtilitySQL.OpenDatabase(gobjScreensSqlConn, Constants.General.DATABASE_SCREENS, False)
             Else
-                If 퀚퀚.State = ConnectionState.Closed Then 퀚퀚.Open()
-                If 퀚퀚.State <> ConnectionState.Open Then
-                    퀚퀚 = Nothing
+                If gobjScreensSqlConn.State = ConnectionState.Closed Then gobjScreensSqlConn.Open()
+                If gobjScreensSqlConn.State <> ConnectionState.Open Then
+                    gobjScreensSqlConn = Nothing
                     퀯()
                 End If
             End If
             Return True
         Catch ex As Exception
-            퀚퀚 = Nothing
+            gobjScreensSqlConn = Nothing
             Return False
         End Try
     End Function
@@ -389,18 +389,18 @@ Partial Friend Module 퀭
     ''' </summary>
     Public Function 큸() As Boolean
         Try
-            If 퀎퀯 Is Nothing Then
-                Utilities.LocalDbUtility.OpenDatabase(퀎퀯, Constants.General.DATABASE_SCREENS, False)
+            If gobjScreensSQLiteConn Is Nothing Then
+                Utilities.LocalDbUtility.OpenDatabase(gobjScreensSQLiteConn, Constants.General.DATABASE_SCREENS, False)
             Else
-                If 퀎퀯.State = ConnectionState.Closed Then 퀎퀯.Open()
-                If 퀎퀯.State <> ConnectionState.Open Then
-                    퀎퀯 = Nothing
+                If gobjScreensSQLiteConn.State = ConnectionState.Closed Then gobjScreensSQLiteConn.Open()
+                If gobjScreensSQLiteConn.State <> ConnectionState.Open Then
+                    gobjScreensSQLiteConn = Nothing
                     큸()
                 End If
             End If
             Return True
         Catch ex As Exception
-            퀎퀯 = Nothing
+            gobjScreensSQLiteConn = Nothing
             Return False
         End Try
     End Function
@@ -437,9 +437,9 @@ Partial Friend Module 퀭
 
     Public Function 큶() As Boolean
         Try
-            If Not 퀎퀯 Is Nothing Then
-                If 퀎퀯.State <> ConnectionState.Closed Then
-                    퀎퀯.Close()
+            If Not gobjScreensSQLiteConn Is Nothing Then
+                If gobjScreensSQLiteConn.State <> ConnectionState.Closed Then
+                    gobjScreensSQLiteConn.Close()
                 End If
             End If
             Return True

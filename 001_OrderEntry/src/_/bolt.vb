@@ -55,8 +55,8 @@ Partial Module 퀭
     Public gblnSearchByLoginIDSetting As Boolean
     Public gblnSearchByFirstNameSetting As Boolean
     Public gblnSearchByLastNameSetting As Boolean
-    Public 퀔퀏 As Boolean
-    Public 퀔퀐 As Boolean
+    Public gblnShowFormBackColorSetting As Boolean
+    Public gblnShowButtonBackColorSetting As Boolean
     Public gblnShowSingleLineBroadCastSetting As Boolean
     Public gblnSetSingleLineFontColourOnlySetting As Boolean
     Public gblnShowExchangeMesagesSetting As Boolean
@@ -72,7 +72,7 @@ Partial Module 퀭
 #End Region
 
     Public gblnDownloadClientMasterOnLoginSetting As Boolean
-    Public 퀔퀲 As Boolean
+    Public gblnShowTabBackColorSetting As Boolean
 
     Public glngDelayInScripSearchInMWSetting As Long
     Public glngDelayInUserSearchSetting As Long
@@ -476,9 +476,9 @@ Partial Module 퀭
     ''' </summary>
     Public Sub 큘()
         UserSettings.OpenGlobalTable(gobjGlobalSettingsSQLiteConn)
-        UserSettings.SetValueForKey(gobjGlobalSettingsSQLiteConn, 0L, UserSettings.ShowButtonBackColor, 퀔퀐)
-        UserSettings.SetValueForKey(gobjGlobalSettingsSQLiteConn, 0L, UserSettings.ShowTabBackColor, 퀔퀲)
-        UserSettings.SetValueForKey(gobjGlobalSettingsSQLiteConn, 0L, UserSettings.ShowFormBackColor, 퀔퀏)
+        UserSettings.SetValueForKey(gobjGlobalSettingsSQLiteConn, 0L, UserSettings.ShowButtonBackColor, gblnShowButtonBackColorSetting)
+        UserSettings.SetValueForKey(gobjGlobalSettingsSQLiteConn, 0L, UserSettings.ShowTabBackColor, gblnShowTabBackColorSetting)
+        UserSettings.SetValueForKey(gobjGlobalSettingsSQLiteConn, 0L, UserSettings.ShowFormBackColor, gblnShowFormBackColorSetting)
     End Sub
 
     ''' <summary>
@@ -486,9 +486,9 @@ Partial Module 퀭
     ''' </summary>
     Public Sub 퀕()
         UserSettingsSQL.OpenGlobalTable(gobjGlobalSettingsSqlConn)
-        UserSettingsSQL.SetValueForKey(gobjGlobalSettingsSqlConn, 0L, UserSettings.ShowButtonBackColor, 퀔퀐)
-        UserSettingsSQL.SetValueForKey(gobjGlobalSettingsSqlConn, 0L, UserSettings.ShowTabBackColor, 퀔퀲)
-        UserSettingsSQL.SetValueForKey(gobjGlobalSettingsSqlConn, 0L, UserSettings.ShowFormBackColor, 퀔퀏)
+        UserSettingsSQL.SetValueForKey(gobjGlobalSettingsSqlConn, 0L, UserSettings.ShowButtonBackColor, gblnShowButtonBackColorSetting)
+        UserSettingsSQL.SetValueForKey(gobjGlobalSettingsSqlConn, 0L, UserSettings.ShowTabBackColor, gblnShowTabBackColorSetting)
+        UserSettingsSQL.SetValueForKey(gobjGlobalSettingsSqlConn, 0L, UserSettings.ShowFormBackColor, gblnShowFormBackColorSetting)
     End Sub
 End Module
 End Namespace

@@ -512,7 +512,7 @@ Partial Module 퀭
     Public Sub 큨(Optional ByVal p_data As String = "")
         Dim com As Process = Nothing
         Try
-            퀆()
+            StartClientServer()
 
             If File.Exists(Application.StartupPath & a.fn.퀽큄()) Then
                 ' Deleting first means a save that fails cannot leave an earlier copy behind.

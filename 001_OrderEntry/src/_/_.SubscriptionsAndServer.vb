@@ -337,8 +337,8 @@ Namespace 큕
         ''' Settings are read on every call, but the server is created only while gobjClientServerSocket is Nothing.
         ''' Once it is set, later calls do nothing, even if Listen failed.
         ''' </summary>
-        Public Sub 퀆()
-            큠()
+        Public Sub StartClientServer()
+            ReadClientServerSettings()
             Try
                 If gobjClientServerSocket Is Nothing Then
                     gobjClientServerSocket = New SocketConnection.ServerSocket(gstrClientServerIP, gintClientServerPort)
@@ -369,7 +369,7 @@ Namespace 큕
         ''' On a missing or malformed setting, the error is logged and gstrClientServerIP and gintClientServerPort keep their previous
         ''' values.
         ''' </summary>
-        Private Sub 큠()
+        Private Sub ReadClientServerSettings()
             Try
                 Dim asr As System.Configuration.AppSettingsReader = New System.Configuration.AppSettingsReader
                 gstrClientServerIP = CType(asr.GetValue(fn.퀽큳(), GetType(System.String)), String)
@@ -386,7 +386,7 @@ Namespace 큕
             gobjClientServerSocket.DisconnectSocket(e.intIndex)
 
             ' Once no client is left connected, the server is closed and cleared, so the next call
-            ' to 퀆 builds a new one.
+            ' to StartClientServer builds a new one.
             If gobjClientServerSocket.ConnectedIndex < 0 Then
                 gobjClientServerSocket.DisconnectSocket()
                 gobjClientServerSocket = Nothing

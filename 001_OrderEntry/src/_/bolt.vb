@@ -263,12 +263,12 @@ Partial Module 퀭
     ''' </summary>
     Public Sub 퀙()
         If 퀎퀌 OrElse 퀎퀍 Then
-            큪()
+            SaveUserSettingsToSql()
         Else
-            큙()
+            SaveUserSettingsToSQLite()
         End If
     End Sub
-    Public Function 큙() As Boolean
+    Public Function SaveUserSettingsToSQLite() As Boolean
         ' .Result blocks the caller until kh finishes, and any exception from it arrives wrapped
         ' in an AggregateException.
         Return Task(Of Boolean).Factory.StartNew(AddressOf New eu().SaveUserSettings).Result
@@ -276,11 +276,11 @@ Partial Module 퀭
     ''' <summary>
     ''' Expects gobjSessionLoginDetails to be set and gobjUserSettingsSQLiteConn opened by the caller, since neither is checked here.
     ''' </summary>
-    Public Sub 큡()
+    Public Sub SaveFitToColumnSettings()
         UserSettings.SetValueForKey(gobjUserSettingsSQLiteConn, gobjSessionLoginDetails.UserId, UserSettings.FitToColumn, gblnFitToColumnSetting.ToString)
         UserSettings.SetValueForKey(gobjUserSettingsSQLiteConn, gobjSessionLoginDetails.UserId, UserSettings.FitToHeaderData, gblnFitToHeaderDataSetting.ToString)
     End Sub
-    Public Sub 큳()
+    Public Sub SaveFitToColumnAllSettings()
         UserSettings.SetValueForKey(gobjUserSettingsSQLiteConn, gobjSessionLoginDetails.UserId, UserSettings.FitToColumnAll, gblnFitToColumnAllSetting.ToString)
         UserSettings.SetValueForKey(gobjUserSettingsSQLiteConn, gobjSessionLoginDetails.UserId, UserSettings.FitToHeaderDataAll, gblnFitToHeaderDataAllSetting.ToString)
     End Sub
@@ -290,7 +290,7 @@ Partial Module 퀭
     ''' when any write throws. After a throw, the keys after the failing one are not written in this
     ''' call.
     ''' </summary>
-    Public Function 큪() As Boolean
+    Public Function SaveUserSettingsToSql() As Boolean
         Try
             ' UserId 0 is treated as no user, so these per-user saves never touch the shared id-0
             ' rows.
@@ -413,7 +413,7 @@ Partial Module 퀭
     ''' Saves only the ShowAddScripControl flag. The SQLite branch always reopens the table, while
     ''' the SQL branch opens it only when the connection is missing or closed.
     ''' </summary>
-    Public Sub 퀽()
+    Public Sub SaveShowAddScripControlSetting()
         Try
             Try
                 If gobjSessionLoginDetails Is Nothing OrElse gobjSessionLoginDetails.UserId = 0 Then
@@ -474,7 +474,7 @@ Partial Module 퀭
     ''' Writes the shared back-color flags under user id 0 through the SQLite global connection gobjGlobalSettingsSQLiteConn,
     ''' not the per-user gobjUserSettingsSQLiteConn.
     ''' </summary>
-    Public Sub 큘()
+    Public Sub SaveGlobalBackColorSettings()
         UserSettings.OpenGlobalTable(gobjGlobalSettingsSQLiteConn)
         UserSettings.SetValueForKey(gobjGlobalSettingsSQLiteConn, 0L, UserSettings.ShowButtonBackColor, gblnShowButtonBackColorSetting)
         UserSettings.SetValueForKey(gobjGlobalSettingsSQLiteConn, 0L, UserSettings.ShowTabBackColor, gblnShowTabBackColorSetting)
@@ -482,9 +482,9 @@ Partial Module 퀭
     End Sub
 
     ''' <summary>
-    ''' The SQL Server counterpart of 큘 writes the same three keys under user id 0 through gobjGlobalSettingsSqlConn.
+    ''' The SQL Server counterpart of SaveGlobalBackColorSettings writes the same three keys under user id 0 through gobjGlobalSettingsSqlConn.
     ''' </summary>
-    Public Sub 퀕()
+    Public Sub SaveGlobalBackColorSettingsToSql()
         UserSettingsSQL.OpenGlobalTable(gobjGlobalSettingsSqlConn)
         UserSettingsSQL.SetValueForKey(gobjGlobalSettingsSqlConn, 0L, UserSettings.ShowButtonBackColor, gblnShowButtonBackColorSetting)
         UserSettingsSQL.SetValueForKey(gobjGlobalSettingsSqlConn, 0L, UserSettings.ShowTabBackColor, gblnShowTabBackColorSetting)

@@ -15,7 +15,7 @@ Partial Public Class frmMultiLegMW_1
 
 #Region "Members and Properties"
 
-    Private 퀁퀒 As MultiLegMW.MarketWatchHelper
+    Private mobjMWHelper As MultiLegMW.MarketWatchHelper
     Private 퀁퀝 As Boolean
     Private 퀁큏 As Boolean
 
@@ -217,7 +217,7 @@ Partial Public Class frmMultiLegMW_1
             End If
 
             ' 큪 is shown only when MaxLegs is exactly 1.
-            If (퀁퀒.MaxLegs = 1) Then
+            If (mobjMWHelper.MaxLegs = 1) Then
                 큪().Visible = True
 
             Else
@@ -253,7 +253,7 @@ Partial Public Class frmMultiLegMW_1
         fs.RestoreDirectory = True
         ' Only single-leg watches can be saved. With more than one leg a warning is shown and no
         ' dialog opens.
-        If (퀁퀒.NoOfLegs > 1) Then
+        If (mobjMWHelper.NoOfLegs > 1) Then
             MyMessage.Show(ExcelReportMessages._WARNING_MSG_142, Me.Text, Maps.Application, CustomDialogIcons.Information)
         Else
             If fs.ShowDialog() = DialogResult.OK Then
@@ -335,23 +335,23 @@ Partial Public Class frmMultiLegMW_1
                 Try
                     xW.WriteStartDocument()
                     xW.WriteStartElement("MARKET_WATCH")
-                    xW.WriteElementString("USID", 퀁퀒.USID)
-                    xW.WriteElementString("SYMBOL", 퀁퀒.Name)
-                    xW.WriteElementString("SEGMENTID", 퀁퀒.SegmentId)
-                    xW.WriteElementString("FORMAT", 퀁퀒.Format)
-                    xW.WriteElementString("NOOFLEGS", 퀁퀒.NoOfLegs)
-                    xW.WriteElementString("TYPE", 퀁퀒.Type)
+                    xW.WriteElementString("USID", mobjMWHelper.USID)
+                    xW.WriteElementString("SYMBOL", mobjMWHelper.Name)
+                    xW.WriteElementString("SEGMENTID", mobjMWHelper.SegmentId)
+                    xW.WriteElementString("FORMAT", mobjMWHelper.Format)
+                    xW.WriteElementString("NOOFLEGS", mobjMWHelper.NoOfLegs)
+                    xW.WriteElementString("TYPE", mobjMWHelper.Type)
 
                     ' A blank Admin is written as GlobalTextY in SELF.
-                    If 퀁퀒.Admin = Moguls.C_BLANK_VALUE Then
+                    If mobjMWHelper.Admin = Moguls.C_BLANK_VALUE Then
                         xW.WriteElementString("SELF", GlobalTextY)
                     Else
-                        xW.WriteElementString("SELF", 퀁퀒.Admin)
+                        xW.WriteElementString("SELF", mobjMWHelper.Admin)
                     End If
-                    xW.WriteElementString("FIELD1", 퀁퀒.FIELD1)
-                    xW.WriteElementString("FIELD2", 퀁퀒.FIELD2)
-                    xW.WriteElementString("FIELD3", 퀁퀒.FIELD3)
-                    xW.WriteElementString("FIELD4", 퀁퀒.FIELD4)
+                    xW.WriteElementString("FIELD1", mobjMWHelper.FIELD1)
+                    xW.WriteElementString("FIELD2", mobjMWHelper.FIELD2)
+                    xW.WriteElementString("FIELD3", mobjMWHelper.FIELD3)
+                    xW.WriteElementString("FIELD4", mobjMWHelper.FIELD4)
                     xW.WriteElementString("COMBO", Moguls.C_BLANK_VALUE)
                     ' Equals the number of COLUMNS entries written from the same array below.
                     xW.WriteElementString("NOOFCOLS", 퀭().MW_Columns_Array.Length.ToString)
@@ -464,11 +464,11 @@ Partial Public Class frmMultiLegMW_1
     ''' </summary>
     Public Sub mntAddNextMonthScript_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         ' Exits without a message when there is no selected leg key.
-        If 퀁퀒.getCurrentlySelectedLegsKey() Is Nothing OrElse 퀁퀒.getCurrentlySelectedLegsKey() = Moguls.C_BLANK_SPACE Then
+        If mobjMWHelper.getCurrentlySelectedLegsKey() Is Nothing OrElse mobjMWHelper.getCurrentlySelectedLegsKey() = Moguls.C_BLANK_SPACE Then
             Exit Sub
         End If
         Try
-            Dim sLegkey As String = 퀁퀒.getCurrentlySelectedLegsKey()
+            Dim sLegkey As String = mobjMWHelper.getCurrentlySelectedLegsKey()
             If Not sLegkey Is Nothing AndAlso sLegkey.Trim().Length > 0 Then
                 Dim sExchnageId As String = GetExchangeIdFromSelectedLegKey(sLegkey)
                 Dim sSegmentId As String = GetMarketIdFromSelectedLegKey(sLegkey)

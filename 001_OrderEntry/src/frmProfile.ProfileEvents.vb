@@ -12,14 +12,14 @@ Partial Public Class frmProfile
     Private 큊퀪 As Boolean
     Private 큊퀢 As Boolean
     ''' <summary>
-    ''' This holds the id of the loaded profile, or empty. 큊퀨 holds its last loaded or saved name.
+    ''' This holds the id of the loaded profile, or empty. mstrLoadedProfileName holds its last loaded or saved name.
     ''' </summary>
-    Private 큊퀊 As String
+    Private mstrLoadedProfileId As String
     ''' <summary>
     ''' This holds a parsed response only between parsing and use in view and save.
     ''' </summary>
-    Private 큊퀥 As RecordSplitter.RecordHelper
-    Private 큊퀨 As String
+    Private mobjResponseRecord As RecordSplitter.RecordHelper
+    Private mstrLoadedProfileName As String
 #End Region
 
 #Region " Functions "
@@ -52,8 +52,8 @@ Partial Public Class frmProfile
     Private Sub frmProfile_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         Me.큊퀢 = False
         Me.큊퀪 = False
-        Me.큊퀊 = String.Empty
-        Me.큊퀨 = String.Empty
+        Me.mstrLoadedProfileId = String.Empty
+        Me.mstrLoadedProfileName = String.Empty
         Me.txtProfileName.Text = String.Empty
         Me.txtProfileName.Focus()
 
@@ -118,7 +118,7 @@ Partial Public Class frmProfile
                 ' The field name is the control name minus its first three characters, so a box
                 ' named "txtName" reads field "Name" of row ROW_DATA_START. A text box name
                 ' shorter than three characters makes Substring throw.
-                ctrl.Text = 큊퀥.getFieldByName(Constants.General.ROW_DATA_START, ctrl.Name.ToString().Substring(3))
+                ctrl.Text = mobjResponseRecord.getFieldByName(Constants.General.ROW_DATA_START, ctrl.Name.ToString().Substring(3))
 
             End If
 
@@ -281,7 +281,7 @@ Partial Public Class frmProfile
             MyMessage.Show(ex.Message, Global.큕.퀭.gstrApplicationName, Me.Text, CustomDialogIcons.Warning)
             Me.큊퀪 = False
             Me.큊퀢 = False
-            Me.큊퀊 = String.Empty
+            Me.mstrLoadedProfileId = String.Empty
             Me.Cursor = Cursors.Default
             Exit Sub
 
@@ -293,8 +293,8 @@ Partial Public Class frmProfile
 
             Me.Cursor = Cursors.Default
             MyMessage.Show(response.Substring(1), Global.큕.퀭.gstrApplicationName, Me.Text, CustomDialogIcons.Warning)
-            Me.큊퀊 = String.Empty
-            Me.큊퀨 = String.Empty
+            Me.mstrLoadedProfileId = String.Empty
+            Me.mstrLoadedProfileName = String.Empty
             Me.큊퀪 = False
             Me.큊퀢 = False
             ClearTextBoxes(Me.pnlProfileDetails.Controls)
@@ -302,16 +302,16 @@ Partial Public Class frmProfile
 
         End If
 
-        Me.큊퀥 = New RecordSplitter.RecordHelper(response)
+        Me.mobjResponseRecord = New RecordSplitter.RecordHelper(response)
         EnableTabPages(True)
         FillTextBoxes(Me.pnlProfileDetails)
-        ' 큊퀨 becomes the baseline the tab handlers compare the name box against.
-        Me.큊퀊 = item.PFID
-        Me.큊퀨 = item.PFName
+        ' mstrLoadedProfileName becomes the baseline the tab handlers compare the name box against.
+        Me.mstrLoadedProfileId = item.PFID
+        Me.mstrLoadedProfileName = item.PFName
         Me.큊퀪 = False
         Me.큊퀢 = True
-        ' This must stay after FillTextBoxes, which reads from 큊퀥.
-        Me.큊퀥 = Nothing
+        ' This must stay after FillTextBoxes, which reads from mobjResponseRecord.
+        Me.mobjResponseRecord = Nothing
 
         Me.btnSaveProfile.Enabled = True
         Me.btnAddProfile.Enabled = True
@@ -331,8 +331,8 @@ Partial Public Class frmProfile
         Me.txtPFName.Focus()
 
         ClearTextBoxes(Me.pnlProfileDetails.Controls)
-        Me.큊퀊 = String.Empty
-        Me.큊퀨 = String.Empty
+        Me.mstrLoadedProfileId = String.Empty
+        Me.mstrLoadedProfileName = String.Empty
 
         Me.btnSaveProfile.Enabled = True
         Me.btnAddProfile.Enabled = False
@@ -409,33 +409,33 @@ Partial Public Class frmProfile
 
             End Try
 
-            Me.큊퀥 = New RecordSplitter.RecordHelper(response)
+            Me.mobjResponseRecord = New RecordSplitter.RecordHelper(response)
 
             ' Success means the first character of the trimmed response equals a.fn.퀒(). Either
             ' way, row 0 field 1 is shown as the message.
             If response.Trim.Substring(0, 1) = a.fn.퀒() Then
 
-                MyMessage.Show(Me.큊퀥.getField(0, 1), Global.큕.퀭.gstrApplicationName, Me.Text, CustomDialogIcons.Information)
+                MyMessage.Show(Me.mobjResponseRecord.getField(0, 1), Global.큕.퀭.gstrApplicationName, Me.Text, CustomDialogIcons.Information)
 
                 If Me.큊퀪 Then
 
                     Me.큊퀢 = False
                     ' Row 2 of the add response gives the new id in field 0 and the value for txtPFROWSTATE in
                     ' field 1. The profile is added to the list here, with no new search.
-                    Me.큊퀊 = Me.큊퀥.getField(2, 0)
-                    Me.txtPFROWSTATE.Text = Me.큊퀥.getField(2, 1)
+                    Me.mstrLoadedProfileId = Me.mobjResponseRecord.getField(2, 0)
+                    Me.txtPFROWSTATE.Text = Me.mobjResponseRecord.getField(2, 1)
                     EnableTextBoxes(Me.pnlProfileDetails.Controls, False)
                     Me.btnSaveProfile.Enabled = False
-                    Me.큊퀨 = Me.txtPFName.Text.Trim()
-                    Me.lstProfiles.Items.Add(New ProfileItem(Me.큊퀊, Me.txtPFName.Text.Trim(), Me.txtPFDescription.Text.Trim))
+                    Me.mstrLoadedProfileName = Me.txtPFName.Text.Trim()
+                    Me.lstProfiles.Items.Add(New ProfileItem(Me.mstrLoadedProfileId, Me.txtPFName.Text.Trim(), Me.txtPFDescription.Text.Trim))
 
                 Else
 
                     ' An edit response with more than two fields in row 0 carries row 2. Otherwise
-                    ' the name box goes back to 큊퀨, so the tab checks see no pending rename.
-                    If Me.큊퀥.numberOfFields(0) > 2 Then
+                    ' the name box goes back to mstrLoadedProfileName, so the tab checks see no pending rename.
+                    If Me.mobjResponseRecord.numberOfFields(0) > 2 Then
 
-                        Me.txtPFROWSTATE.Text = Me.큊퀥.getField(2, 0)
+                        Me.txtPFROWSTATE.Text = Me.mobjResponseRecord.getField(2, 0)
 
                         ' Here we have to find the profile from the List which was selected
                         For index As Integer = 0 To Me.lstProfiles.Items.Count - 1
@@ -457,11 +457,11 @@ Partial Public Class frmProfile
 
                         Next
 
-                        Me.큊퀨 = Me.txtPFName.Text.Trim()
+                        Me.mstrLoadedProfileName = Me.txtPFName.Text.Trim()
 
                     Else
 
-                        Me.txtPFName.Text = Me.큊퀨
+                        Me.txtPFName.Text = Me.mstrLoadedProfileName
 
                     End If
 
@@ -470,14 +470,14 @@ Partial Public Class frmProfile
                 End If
 
                 EnableTabPages(True)
-                Me.큊퀥 = Nothing
+                Me.mobjResponseRecord = Nothing
 
                 Me.btnFindProfiles.Enabled = True
                 Me.btnAddProfile.Enabled = True
 
             Else
 
-                MyMessage.Show(Me.큊퀥.getField(0, 1), Global.큕.퀭.gstrApplicationName, Me.Text, CustomDialogIcons.Information)
+                MyMessage.Show(Me.mobjResponseRecord.getField(0, 1), Global.큕.퀭.gstrApplicationName, Me.Text, CustomDialogIcons.Information)
                 Me.btnFindProfiles.Enabled = False
                 Me.btnAddProfile.Enabled = False
 
@@ -534,17 +534,17 @@ Partial Public Class frmProfile
 
             End Try
 
-            Me.큊퀥 = New RecordSplitter.RecordHelper(response)
+            Me.mobjResponseRecord = New RecordSplitter.RecordHelper(response)
 
             ' A nonzero code in row 0 field 0 keeps the item, and zero removes it. CDbl throws if
             ' that field is not numeric.
-            If CDbl(Me.큊퀥.getField(0, 0)) <> 0 Then
+            If CDbl(Me.mobjResponseRecord.getField(0, 0)) <> 0 Then
 
-                MyMessage.Show(Me.큊퀥.getField(0, 1), Global.큕.퀭.gstrApplicationName, Me.Text, CustomDialogIcons.Warning)
+                MyMessage.Show(Me.mobjResponseRecord.getField(0, 1), Global.큕.퀭.gstrApplicationName, Me.Text, CustomDialogIcons.Warning)
 
             Else
 
-                MyMessage.Show(Me.큊퀥.getField(0, 1), Global.큕.퀭.gstrApplicationName, Me.Text, CustomDialogIcons.Information)
+                MyMessage.Show(Me.mobjResponseRecord.getField(0, 1), Global.큕.퀭.gstrApplicationName, Me.Text, CustomDialogIcons.Information)
                 Me.lstProfiles.Items.Remove(item)
 
             End If
@@ -572,8 +572,8 @@ Partial Public Class frmProfile
         Me.큊퀪 = False
         Me.큊퀢 = False
 
-        Me.큊퀊 = String.Empty
-        Me.큊퀨 = String.Empty
+        Me.mstrLoadedProfileId = String.Empty
+        Me.mstrLoadedProfileName = String.Empty
 
         Me.btnSaveProfile.Enabled = False
 
@@ -614,7 +614,7 @@ Partial Public Class frmProfile
 
     Private Sub ShowContractMarginTab()
 
-        If Me.txtPFName.Text.Trim() <> Me.큊퀨 Then
+        If Me.txtPFName.Text.Trim() <> Me.mstrLoadedProfileName Then
 
             Dim result As CustomDialogResults
             result = MyMessage.Show(a.fn.퀦퀠(), Global.큕.퀭.gstrApplicationName, Me.Text, CustomDialogButtons.YesNoCancel, CustomDialogIcons.Question)
@@ -623,7 +623,7 @@ Partial Public Class frmProfile
             ' return without touching the tab's control.
             If result = CustomDialogResults.Cancel Then
 
-                Me.txtPFName.Text = Me.큊퀨
+                Me.txtPFName.Text = Me.mstrLoadedProfileName
 
             Else
 
@@ -635,13 +635,13 @@ Partial Public Class frmProfile
 
         Me.Cursor = Cursors.WaitCursor
 
-        ' After an add, 큊퀪 stays True and 큊퀊 holds the id the server returned, so this branch also
+        ' After an add, 큊퀪 stays True and mstrLoadedProfileId holds the id the server returned, so this branch also
         ' serves a just-saved profile. If neither flag is set, the control is left unchanged.
         If Me.큊퀪 Then
 
             Me.ctlListContractMargin.ShowContractMargin = True
             Me.ctlListContractMargin.ProfileName = Me.txtPFName.Text.Trim
-            Me.ctlListContractMargin.ProfileId = Me.큊퀊
+            Me.ctlListContractMargin.ProfileId = Me.mstrLoadedProfileId
 
         Else
 
@@ -649,7 +649,7 @@ Partial Public Class frmProfile
 
                 Me.ctlListContractMargin.ShowContractMargin = False
                 Me.ctlListContractMargin.ProfileName = Me.txtPFName.Text.Trim
-                Me.ctlListContractMargin.ProfileId = Me.큊퀊
+                Me.ctlListContractMargin.ProfileId = Me.mstrLoadedProfileId
 
             End If
 
@@ -661,14 +661,14 @@ Partial Public Class frmProfile
 
     Private Sub ShowRightsLimitsTab()
 
-        If Me.txtPFName.Text.Trim() <> Me.큊퀨 Then
+        If Me.txtPFName.Text.Trim() <> Me.mstrLoadedProfileName Then
 
             Dim result As CustomDialogResults
             result = MyMessage.Show(a.fn.퀦퀠(), Global.큕.퀭.gstrApplicationName, Me.Text, CustomDialogButtons.YesNoCancel, CustomDialogIcons.Question)
 
             If result = CustomDialogResults.Cancel Then
 
-                Me.txtPFName.Text = Me.큊퀨
+                Me.txtPFName.Text = Me.mstrLoadedProfileName
 
             Else
 
@@ -684,7 +684,7 @@ Partial Public Class frmProfile
 
             Me.ctlListRightLimits.ShowRightsLimits = True
             Me.ctlListRightLimits.ProfileName = Me.txtPFName.Text.Trim()
-            Me.ctlListRightLimits.ProfileId = Me.큊퀊
+            Me.ctlListRightLimits.ProfileId = Me.mstrLoadedProfileId
 
         Else
 
@@ -692,7 +692,7 @@ Partial Public Class frmProfile
 
                 Me.ctlListRightLimits.ShowRightsLimits = False
                 Me.ctlListRightLimits.ProfileName = Me.txtPFName.Text.Trim()
-                Me.ctlListRightLimits.ProfileId = Me.큊퀊
+                Me.ctlListRightLimits.ProfileId = Me.mstrLoadedProfileId
 
             End If
 
@@ -704,14 +704,14 @@ Partial Public Class frmProfile
 
     Private Sub ShowTradingRightsTab()
 
-        If Me.txtPFName.Text.Trim() <> Me.큊퀨 Then
+        If Me.txtPFName.Text.Trim() <> Me.mstrLoadedProfileName Then
 
             Dim result As CustomDialogResults
             result = MyMessage.Show(a.fn.퀦퀠(), Global.큕.퀭.gstrApplicationName, Me.Text, CustomDialogButtons.YesNoCancel, CustomDialogIcons.Question)
 
             If result = CustomDialogResults.Cancel Then
 
-                Me.txtPFName.Text = Me.큊퀨
+                Me.txtPFName.Text = Me.mstrLoadedProfileName
 
             Else
 
@@ -727,14 +727,14 @@ Partial Public Class frmProfile
 
             Me.ctlListTradingRights.ShowTradingRights = True
             Me.ctlListTradingRights.ProfileName = Me.txtPFName.Text.Trim()
-            Me.ctlListTradingRights.ProfileId = Me.큊퀊
+            Me.ctlListTradingRights.ProfileId = Me.mstrLoadedProfileId
 
         Else
             If Me.큊퀢 Then
 
                 Me.ctlListTradingRights.ShowTradingRights = False
                 Me.ctlListTradingRights.ProfileName = Me.txtPFName.Text.Trim()
-                Me.ctlListTradingRights.ProfileId = Me.큊퀊
+                Me.ctlListTradingRights.ProfileId = Me.mstrLoadedProfileId
 
             End If
 
@@ -744,14 +744,14 @@ Partial Public Class frmProfile
 
     Private Sub ShowMarkToMarketTab()
 
-        If Me.txtPFName.Text.Trim() <> Me.큊퀨 Then
+        If Me.txtPFName.Text.Trim() <> Me.mstrLoadedProfileName Then
 
             Dim result As CustomDialogResults
             result = MyMessage.Show(a.fn.퀦퀠(), Global.큕.퀭.gstrApplicationName, Me.Text, CustomDialogButtons.YesNoCancel, CustomDialogIcons.Question)
 
             If result = CustomDialogResults.Cancel Then
 
-                Me.txtPFName.Text = Me.큊퀨
+                Me.txtPFName.Text = Me.mstrLoadedProfileName
 
             Else
 
@@ -767,7 +767,7 @@ Partial Public Class frmProfile
 
             Me.ctlListMarkToMarket.ShowMarkToMarket = True
             Me.ctlListMarkToMarket.ProfileName = Me.txtPFName.Text.Trim
-            Me.ctlListMarkToMarket.ProfileId = Me.큊퀊
+            Me.ctlListMarkToMarket.ProfileId = Me.mstrLoadedProfileId
 
         Else
 
@@ -775,7 +775,7 @@ Partial Public Class frmProfile
 
                 Me.ctlListMarkToMarket.ShowMarkToMarket = False
                 Me.ctlListMarkToMarket.ProfileName = Me.txtPFName.Text.Trim
-                Me.ctlListMarkToMarket.ProfileId = Me.큊퀊
+                Me.ctlListMarkToMarket.ProfileId = Me.mstrLoadedProfileId
 
             End If
 
@@ -787,14 +787,14 @@ Partial Public Class frmProfile
 
     Private Sub ShowUserConfigurationTab()
 
-        If Me.txtPFName.Text.Trim() <> Me.큊퀨 Then
+        If Me.txtPFName.Text.Trim() <> Me.mstrLoadedProfileName Then
 
             Dim result As CustomDialogResults
             result = MyMessage.Show(a.fn.퀦퀠(), Global.큕.퀭.gstrApplicationName, Me.Text, CustomDialogButtons.YesNoCancel, CustomDialogIcons.Question)
 
             If result = CustomDialogResults.Cancel Then
 
-                Me.txtPFName.Text = Me.큊퀨
+                Me.txtPFName.Text = Me.mstrLoadedProfileName
 
             Else
 
@@ -804,12 +804,12 @@ Partial Public Class frmProfile
 
         End If
 
-        ' Unlike the other tabs, this one takes 큊퀨 rather than the name box text and ignores 큊퀪
+        ' Unlike the other tabs, this one takes mstrLoadedProfileName rather than the name box text and ignores 큊퀪
         ' and 큊퀢. It clears Id and UserId before loading.
         Me.ctlUserConfigurationDetails.Id = String.Empty
         Me.ctlUserConfigurationDetails.UserId = String.Empty
-        Me.ctlUserConfigurationDetails.ProfileId = Me.큊퀊
-        Me.ctlUserConfigurationDetails.ProfileName = Me.큊퀨
+        Me.ctlUserConfigurationDetails.ProfileId = Me.mstrLoadedProfileId
+        Me.ctlUserConfigurationDetails.ProfileName = Me.mstrLoadedProfileName
         Me.ctlUserConfigurationDetails.SetUserConfigurationDetails()
 
     End Sub

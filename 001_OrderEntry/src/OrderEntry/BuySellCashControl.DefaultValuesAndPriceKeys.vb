@@ -3,13 +3,13 @@ Namespace OrderEntry
         Inherits BuySellControlBase
         Implements IBuySellControl
 
-        Private 퀻퀪 As OrderEntry.CashOrderEntry
+        Private mobjCashOrderEntry As OrderEntry.CashOrderEntry
 
         ''' <summary>
         ''' Fills 큲, 퀲 and 큨 for the selected order type. In Mode 1 the price comes from the first
         ''' source that applies: the security's defaultPrice (only when IsDefaultOrdSettings is set
         ''' and the value is nonzero), then the live ask for a buy or the bid for a sell, then
-        ''' 퀻퀪.Price, then a.fn.큨(). Protection follows the same pattern: defaultProtPer under the
+        ''' mobjCashOrderEntry.Price, then a.fn.큨(). Protection follows the same pattern: defaultProtPer under the
         ''' same rule, then preference setting 21 if it is nonzero, then a.fn.퀈().
         ''' </summary>
         Private Sub SetDefaultOrderValues(
@@ -32,8 +32,8 @@ Namespace OrderEntry
                 Dim dblDefaultProtection As Double = 0.0
                 ' Whitespace-only text counts as absent. A non-numeric value fails the conversion
                 ' on the next line, and the Catch then stops the rest of the method.
-                If Not (String.IsNullOrEmpty(퀻퀪.OrderPrefSettings(21).Trim())) Then
-                    dblDefaultProtection = 퀻퀪.OrderPrefSettings(21)
+                If Not (String.IsNullOrEmpty(mobjCashOrderEntry.OrderPrefSettings(21).Trim())) Then
+                    dblDefaultProtection = mobjCashOrderEntry.OrderPrefSettings(21)
                 End If
 
                 ' This branch covers limit, market and block deal. SL-M, OCO, SL and any other
@@ -62,19 +62,19 @@ Namespace OrderEntry
                         퀲().Enabled = True
                     End If
 
-                    If 퀻퀪.Mode = 1 Then
+                    If mobjCashOrderEntry.Mode = 1 Then
                         ' If 큲 is zero and SecurityInfo exists but neither the security default
                         ' nor preference 21 applies, 퀲 keeps its existing text. The a.fn.퀈() reset
                         ' below runs only when SecurityInfo is Nothing or 큲 is non-numeric or
                         ' nonzero, and the preference did not apply.
-                        If IsNumeric(CType(큲(), System.Windows.Forms.TextBox).Text) AndAlso CType(큲(), System.Windows.Forms.TextBox).Text = 0 AndAlso Not 퀻퀪.SecurityInfo Is Nothing Then
+                        If IsNumeric(CType(큲(), System.Windows.Forms.TextBox).Text) AndAlso CType(큲(), System.Windows.Forms.TextBox).Text = 0 AndAlso Not mobjCashOrderEntry.SecurityInfo Is Nothing Then
 
                             ' IsNumeric is checked before CDec, so a non-numeric default is
                             ' skipped instead of throwing. A zero default also falls through to
                             ' the preference.
-                            If Not 퀻퀪.SecurityInfo Is Nothing AndAlso Not (String.IsNullOrWhiteSpace(퀻퀪.SecurityInfo.defaultProtPer)) AndAlso IsNumeric(퀻퀪.SecurityInfo.defaultProtPer) AndAlso CDec(퀻퀪.SecurityInfo.defaultProtPer) <> 0 AndAlso 퀻퀪.SecurityInfo.IsDefaultOrdSettings Then
+                            If Not mobjCashOrderEntry.SecurityInfo Is Nothing AndAlso Not (String.IsNullOrWhiteSpace(mobjCashOrderEntry.SecurityInfo.defaultProtPer)) AndAlso IsNumeric(mobjCashOrderEntry.SecurityInfo.defaultProtPer) AndAlso CDec(mobjCashOrderEntry.SecurityInfo.defaultProtPer) <> 0 AndAlso mobjCashOrderEntry.SecurityInfo.IsDefaultOrdSettings Then
                                 'Protection % should be taken always
-                                CType(퀲(), System.Windows.Forms.TextBox).Text = 퀻퀪.SecurityInfo.defaultProtPer
+                                CType(퀲(), System.Windows.Forms.TextBox).Text = mobjCashOrderEntry.SecurityInfo.defaultProtPer
 
                             Else
                                 If Not dblDefaultProtection = 0.0 AndAlso IsNumeric(CType(큲(), System.Windows.Forms.TextBox).Text) AndAlso CType(큲(), System.Windows.Forms.TextBox).Text = 0 Then
@@ -92,12 +92,12 @@ Namespace OrderEntry
                         ' its text as it is, but the field is disabled in every case.
                         CType(큨(), System.Windows.Forms.TextBox).Text = a.fn.퀈()
 
-                    ElseIf 퀻퀪.Mode = 2 Then
+                    ElseIf mobjCashOrderEntry.Mode = 2 Then
                         CType(큨(), System.Windows.Forms.TextBox).Text = a.fn.퀈()
                     End If
                     큨().Enabled = False
 
-                    If 퀻퀪.Mode = 1 Then
+                    If mobjCashOrderEntry.Mode = 1 Then
 
                         ' Only limit gets a default price. Market was fixed above, and block deal
                         ' keeps what 큲 already holds.
@@ -105,24 +105,24 @@ Namespace OrderEntry
                             Dim dblMarketPrice As Double = 0.0
                             ' BuySellIndicator must be upper case to match. Any other value,
                             ' including lower-case text, takes the bid path.
-                            If 퀻퀪.BuySellIndicator = Constants.General.BUY.ToUpper Then
+                            If mobjCashOrderEntry.BuySellIndicator = Constants.General.BUY.ToUpper Then
                                 ' A zero or negative quote leaves dblMarketPrice at 0, so the
-                                ' chain below falls through to 퀻퀪.Price.
-                                If CDbl(MarketQuotes.Instance.GetAskPriceFromHash(퀻퀪.Token, 퀻퀪.ExchangeID, 퀻퀪.MarketID)) > 0.0 Then
-                                    dblMarketPrice = CDbl(MarketQuotes.Instance.GetAskPriceFromHash(퀻퀪.Token, 퀻퀪.ExchangeID, 퀻퀪.MarketID))
+                                ' chain below falls through to mobjCashOrderEntry.Price.
+                                If CDbl(MarketQuotes.Instance.GetAskPriceFromHash(mobjCashOrderEntry.Token, mobjCashOrderEntry.ExchangeID, mobjCashOrderEntry.MarketID)) > 0.0 Then
+                                    dblMarketPrice = CDbl(MarketQuotes.Instance.GetAskPriceFromHash(mobjCashOrderEntry.Token, mobjCashOrderEntry.ExchangeID, mobjCashOrderEntry.MarketID))
                                 End If
                             Else
-                                If CDbl(MarketQuotes.Instance.GetBidPriceFromHash(퀻퀪.Token, 퀻퀪.ExchangeID, 퀻퀪.MarketID)) > 0.0 Then
-                                    dblMarketPrice = CDbl(MarketQuotes.Instance.GetBidPriceFromHash(퀻퀪.Token, 퀻퀪.ExchangeID, 퀻퀪.MarketID))
+                                If CDbl(MarketQuotes.Instance.GetBidPriceFromHash(mobjCashOrderEntry.Token, mobjCashOrderEntry.ExchangeID, mobjCashOrderEntry.MarketID)) > 0.0 Then
+                                    dblMarketPrice = CDbl(MarketQuotes.Instance.GetBidPriceFromHash(mobjCashOrderEntry.Token, mobjCashOrderEntry.ExchangeID, mobjCashOrderEntry.MarketID))
                                 End If
                             End If
 
-                            If Not 퀻퀪.SecurityInfo Is Nothing AndAlso Not (String.IsNullOrWhiteSpace(퀻퀪.SecurityInfo.defaultPrice)) AndAlso IsNumeric(퀻퀪.SecurityInfo.defaultPrice) AndAlso CDec(퀻퀪.SecurityInfo.defaultPrice) <> 0 AndAlso 퀻퀪.SecurityInfo.IsDefaultOrdSettings Then
-                                CType(큲(), System.Windows.Forms.TextBox).Text = 퀻퀪.SecurityInfo.defaultPrice
+                            If Not mobjCashOrderEntry.SecurityInfo Is Nothing AndAlso Not (String.IsNullOrWhiteSpace(mobjCashOrderEntry.SecurityInfo.defaultPrice)) AndAlso IsNumeric(mobjCashOrderEntry.SecurityInfo.defaultPrice) AndAlso CDec(mobjCashOrderEntry.SecurityInfo.defaultPrice) <> 0 AndAlso mobjCashOrderEntry.SecurityInfo.IsDefaultOrdSettings Then
+                                CType(큲(), System.Windows.Forms.TextBox).Text = mobjCashOrderEntry.SecurityInfo.defaultPrice
                             ElseIf dblMarketPrice > 0 Then
                                 CType(큲(), System.Windows.Forms.TextBox).Text = dblMarketPrice
-                            ElseIf IsNumeric(퀻퀪.Price) AndAlso CDbl(퀻퀪.Price) > 0.0 Then
-                                CType(큲(), System.Windows.Forms.TextBox).Text = 퀻퀪.Price
+                            ElseIf IsNumeric(mobjCashOrderEntry.Price) AndAlso CDbl(mobjCashOrderEntry.Price) > 0.0 Then
+                                CType(큲(), System.Windows.Forms.TextBox).Text = mobjCashOrderEntry.Price
                             Else
                                 'If Moficiation Mkt Type Allow
                                 'Marketprice should be set
@@ -144,11 +144,11 @@ Namespace OrderEntry
                         Else
                             퀲().Enabled = True
 
-                            If IsNumeric(CType(큲(), System.Windows.Forms.TextBox).Text) AndAlso CType(큲(), System.Windows.Forms.TextBox).Text = 0 AndAlso Not 퀻퀪.SecurityInfo Is Nothing Then
+                            If IsNumeric(CType(큲(), System.Windows.Forms.TextBox).Text) AndAlso CType(큲(), System.Windows.Forms.TextBox).Text = 0 AndAlso Not mobjCashOrderEntry.SecurityInfo Is Nothing Then
 
-                                If Not 퀻퀪.SecurityInfo Is Nothing AndAlso Not (String.IsNullOrWhiteSpace(퀻퀪.SecurityInfo.defaultProtPer)) AndAlso IsNumeric(퀻퀪.SecurityInfo.defaultProtPer) AndAlso CDec(퀻퀪.SecurityInfo.defaultProtPer) <> 0 AndAlso 퀻퀪.SecurityInfo.IsDefaultOrdSettings Then
+                                If Not mobjCashOrderEntry.SecurityInfo Is Nothing AndAlso Not (String.IsNullOrWhiteSpace(mobjCashOrderEntry.SecurityInfo.defaultProtPer)) AndAlso IsNumeric(mobjCashOrderEntry.SecurityInfo.defaultProtPer) AndAlso CDec(mobjCashOrderEntry.SecurityInfo.defaultProtPer) <> 0 AndAlso mobjCashOrderEntry.SecurityInfo.IsDefaultOrdSettings Then
                                     'Protection % should be taken always
-                                    CType(퀲(), System.Windows.Forms.TextBox).Text = 퀻퀪.SecurityInfo.defaultProtPer
+                                    CType(퀲(), System.Windows.Forms.TextBox).Text = mobjCashOrderEntry.SecurityInfo.defaultProtPer
 
                                 Else
                                     If Not dblDefaultProtection = 0.0 AndAlso IsNumeric(CType(큲(), System.Windows.Forms.TextBox).Text) AndAlso CType(큲(), System.Windows.Forms.TextBox).Text = 0 Then
@@ -171,24 +171,24 @@ Namespace OrderEntry
                         큲().Enabled = True
                         CType(퀲(), System.Windows.Forms.TextBox).Text = a.fn.퀈()
                         Dim dblMarketPrice As Double = 0.0
-                        If 퀻퀪.Mode = 1 Then
+                        If mobjCashOrderEntry.Mode = 1 Then
 
-                            If 퀻퀪.BuySellIndicator = Constants.General.BUY.ToUpper Then
-                                If CDbl(MarketQuotes.Instance.GetAskPriceFromHash(퀻퀪.Token, 퀻퀪.ExchangeID, 퀻퀪.MarketID)) > 0.0 Then
-                                    dblMarketPrice = CDbl(MarketQuotes.Instance.GetAskPriceFromHash(퀻퀪.Token, 퀻퀪.ExchangeID, 퀻퀪.MarketID))
+                            If mobjCashOrderEntry.BuySellIndicator = Constants.General.BUY.ToUpper Then
+                                If CDbl(MarketQuotes.Instance.GetAskPriceFromHash(mobjCashOrderEntry.Token, mobjCashOrderEntry.ExchangeID, mobjCashOrderEntry.MarketID)) > 0.0 Then
+                                    dblMarketPrice = CDbl(MarketQuotes.Instance.GetAskPriceFromHash(mobjCashOrderEntry.Token, mobjCashOrderEntry.ExchangeID, mobjCashOrderEntry.MarketID))
                                 End If
                             Else
-                                If CDbl(MarketQuotes.Instance.GetBidPriceFromHash(퀻퀪.Token, 퀻퀪.ExchangeID, 퀻퀪.MarketID)) > 0.0 Then
-                                    dblMarketPrice = CDbl(MarketQuotes.Instance.GetBidPriceFromHash(퀻퀪.Token, 퀻퀪.ExchangeID, 퀻퀪.MarketID))
+                                If CDbl(MarketQuotes.Instance.GetBidPriceFromHash(mobjCashOrderEntry.Token, mobjCashOrderEntry.ExchangeID, mobjCashOrderEntry.MarketID)) > 0.0 Then
+                                    dblMarketPrice = CDbl(MarketQuotes.Instance.GetBidPriceFromHash(mobjCashOrderEntry.Token, mobjCashOrderEntry.ExchangeID, mobjCashOrderEntry.MarketID))
                                 End If
                             End If
 
-                            If Not 퀻퀪.SecurityInfo Is Nothing AndAlso Not (String.IsNullOrWhiteSpace(퀻퀪.SecurityInfo.defaultPrice)) AndAlso IsNumeric(퀻퀪.SecurityInfo.defaultPrice) AndAlso CDec(퀻퀪.SecurityInfo.defaultPrice) <> 0 AndAlso 퀻퀪.SecurityInfo.IsDefaultOrdSettings Then
-                                CType(큲(), System.Windows.Forms.TextBox).Text = 퀻퀪.SecurityInfo.defaultPrice
+                            If Not mobjCashOrderEntry.SecurityInfo Is Nothing AndAlso Not (String.IsNullOrWhiteSpace(mobjCashOrderEntry.SecurityInfo.defaultPrice)) AndAlso IsNumeric(mobjCashOrderEntry.SecurityInfo.defaultPrice) AndAlso CDec(mobjCashOrderEntry.SecurityInfo.defaultPrice) <> 0 AndAlso mobjCashOrderEntry.SecurityInfo.IsDefaultOrdSettings Then
+                                CType(큲(), System.Windows.Forms.TextBox).Text = mobjCashOrderEntry.SecurityInfo.defaultPrice
                             ElseIf dblMarketPrice > 0 Then
                                 CType(큲(), System.Windows.Forms.TextBox).Text = dblMarketPrice
-                            ElseIf IsNumeric(퀻퀪.Price) AndAlso CDbl(퀻퀪.Price) > 0.0 Then
-                                CType(큲(), System.Windows.Forms.TextBox).Text = 퀻퀪.Price
+                            ElseIf IsNumeric(mobjCashOrderEntry.Price) AndAlso CDbl(mobjCashOrderEntry.Price) > 0.0 Then
+                                CType(큲(), System.Windows.Forms.TextBox).Text = mobjCashOrderEntry.Price
                             Else
                                 CType(큲(), System.Windows.Forms.TextBox).Text = a.fn.큨()
                             End If
@@ -199,11 +199,11 @@ Namespace OrderEntry
                         Else
                             퀲().Enabled = True
 
-                            If IsNumeric(CType(큲(), System.Windows.Forms.TextBox).Text) AndAlso CType(큲(), System.Windows.Forms.TextBox).Text = 0 AndAlso Not 퀻퀪.SecurityInfo Is Nothing Then
+                            If IsNumeric(CType(큲(), System.Windows.Forms.TextBox).Text) AndAlso CType(큲(), System.Windows.Forms.TextBox).Text = 0 AndAlso Not mobjCashOrderEntry.SecurityInfo Is Nothing Then
 
-                                If Not 퀻퀪.SecurityInfo Is Nothing AndAlso Not (String.IsNullOrWhiteSpace(퀻퀪.SecurityInfo.defaultProtPer)) AndAlso IsNumeric(퀻퀪.SecurityInfo.defaultProtPer) AndAlso CDec(퀻퀪.SecurityInfo.defaultProtPer) <> 0 AndAlso 퀻퀪.SecurityInfo.IsDefaultOrdSettings Then
+                                If Not mobjCashOrderEntry.SecurityInfo Is Nothing AndAlso Not (String.IsNullOrWhiteSpace(mobjCashOrderEntry.SecurityInfo.defaultProtPer)) AndAlso IsNumeric(mobjCashOrderEntry.SecurityInfo.defaultProtPer) AndAlso CDec(mobjCashOrderEntry.SecurityInfo.defaultProtPer) <> 0 AndAlso mobjCashOrderEntry.SecurityInfo.IsDefaultOrdSettings Then
                                     'Protection % should be taken always
-                                    CType(퀲(), System.Windows.Forms.TextBox).Text = 퀻퀪.SecurityInfo.defaultProtPer
+                                    CType(퀲(), System.Windows.Forms.TextBox).Text = mobjCashOrderEntry.SecurityInfo.defaultProtPer
 
                                 Else
                                     If Not dblDefaultProtection = 0.0 AndAlso IsNumeric(CType(큲(), System.Windows.Forms.TextBox).Text) AndAlso CType(큲(), System.Windows.Forms.TextBox).Text = 0 Then
@@ -235,34 +235,34 @@ Namespace OrderEntry
                         ' the current 큲 text.
                         If CType(큣(), System.Windows.Forms.ComboBox).Text.Trim.ToUpper = Constants.General.ORDER_TYPE_SL.ToUpper Then
                             Dim dblMarketPrice As Double = 0.0
-                            If 퀻퀪.Mode = 1 Then
+                            If mobjCashOrderEntry.Mode = 1 Then
 
-                                If 퀻퀪.BuySellIndicator = Constants.General.BUY.ToUpper Then
-                                    If CDbl(MarketQuotes.Instance.GetAskPriceFromHash(퀻퀪.Token, 퀻퀪.ExchangeID, 퀻퀪.MarketID)) > 0.0 Then
-                                        dblMarketPrice = CDbl(MarketQuotes.Instance.GetAskPriceFromHash(퀻퀪.Token, 퀻퀪.ExchangeID, 퀻퀪.MarketID))
+                                If mobjCashOrderEntry.BuySellIndicator = Constants.General.BUY.ToUpper Then
+                                    If CDbl(MarketQuotes.Instance.GetAskPriceFromHash(mobjCashOrderEntry.Token, mobjCashOrderEntry.ExchangeID, mobjCashOrderEntry.MarketID)) > 0.0 Then
+                                        dblMarketPrice = CDbl(MarketQuotes.Instance.GetAskPriceFromHash(mobjCashOrderEntry.Token, mobjCashOrderEntry.ExchangeID, mobjCashOrderEntry.MarketID))
                                     End If
                                 Else
-                                    If CDbl(MarketQuotes.Instance.GetBidPriceFromHash(퀻퀪.Token, 퀻퀪.ExchangeID, 퀻퀪.MarketID)) > 0.0 Then
-                                        dblMarketPrice = CDbl(MarketQuotes.Instance.GetBidPriceFromHash(퀻퀪.Token, 퀻퀪.ExchangeID, 퀻퀪.MarketID))
+                                    If CDbl(MarketQuotes.Instance.GetBidPriceFromHash(mobjCashOrderEntry.Token, mobjCashOrderEntry.ExchangeID, mobjCashOrderEntry.MarketID)) > 0.0 Then
+                                        dblMarketPrice = CDbl(MarketQuotes.Instance.GetBidPriceFromHash(mobjCashOrderEntry.Token, mobjCashOrderEntry.ExchangeID, mobjCashOrderEntry.MarketID))
                                     End If
                                 End If
 
-                                If Not 퀻퀪.SecurityInfo Is Nothing AndAlso Not (String.IsNullOrWhiteSpace(퀻퀪.SecurityInfo.defaultPrice)) AndAlso IsNumeric(퀻퀪.SecurityInfo.defaultPrice) AndAlso CDec(퀻퀪.SecurityInfo.defaultPrice) <> 0 AndAlso 퀻퀪.SecurityInfo.IsDefaultOrdSettings Then
-                                    CType(큲(), System.Windows.Forms.TextBox).Text = 퀻퀪.SecurityInfo.defaultPrice
+                                If Not mobjCashOrderEntry.SecurityInfo Is Nothing AndAlso Not (String.IsNullOrWhiteSpace(mobjCashOrderEntry.SecurityInfo.defaultPrice)) AndAlso IsNumeric(mobjCashOrderEntry.SecurityInfo.defaultPrice) AndAlso CDec(mobjCashOrderEntry.SecurityInfo.defaultPrice) <> 0 AndAlso mobjCashOrderEntry.SecurityInfo.IsDefaultOrdSettings Then
+                                    CType(큲(), System.Windows.Forms.TextBox).Text = mobjCashOrderEntry.SecurityInfo.defaultPrice
                                 ElseIf dblMarketPrice > 0 Then
                                     CType(큲(), System.Windows.Forms.TextBox).Text = dblMarketPrice
-                                ElseIf IsNumeric(퀻퀪.Price) AndAlso CDbl(퀻퀪.Price) > 0.0 Then
-                                    CType(큲(), System.Windows.Forms.TextBox).Text = 퀻퀪.Price
+                                ElseIf IsNumeric(mobjCashOrderEntry.Price) AndAlso CDbl(mobjCashOrderEntry.Price) > 0.0 Then
+                                    CType(큲(), System.Windows.Forms.TextBox).Text = mobjCashOrderEntry.Price
                                 Else
                                     CType(큲(), System.Windows.Forms.TextBox).Text = a.fn.큨()
                                 End If
 
 
                             End If
-                            If IsNumeric(CType(큲(), System.Windows.Forms.TextBox).Text) AndAlso CType(큲(), System.Windows.Forms.TextBox).Text = 0 AndAlso Not 퀻퀪.SecurityInfo Is Nothing Then
-                                If Not String.IsNullOrWhiteSpace(퀻퀪.SecurityInfo.defaultProtPer) AndAlso IsNumeric(퀻퀪.SecurityInfo.defaultProtPer) AndAlso CDec(퀻퀪.SecurityInfo.defaultProtPer) <> 0 AndAlso 퀻퀪.SecurityInfo.IsDefaultOrdSettings Then
+                            If IsNumeric(CType(큲(), System.Windows.Forms.TextBox).Text) AndAlso CType(큲(), System.Windows.Forms.TextBox).Text = 0 AndAlso Not mobjCashOrderEntry.SecurityInfo Is Nothing Then
+                                If Not String.IsNullOrWhiteSpace(mobjCashOrderEntry.SecurityInfo.defaultProtPer) AndAlso IsNumeric(mobjCashOrderEntry.SecurityInfo.defaultProtPer) AndAlso CDec(mobjCashOrderEntry.SecurityInfo.defaultProtPer) <> 0 AndAlso mobjCashOrderEntry.SecurityInfo.IsDefaultOrdSettings Then
                                     'Protection % should be taken always
-                                    CType(퀲(), System.Windows.Forms.TextBox).Text = 퀻퀪.SecurityInfo.defaultProtPer
+                                    CType(퀲(), System.Windows.Forms.TextBox).Text = mobjCashOrderEntry.SecurityInfo.defaultProtPer
                                 Else
                                     If Not dblDefaultProtection = 0.0 AndAlso IsNumeric(CType(큲(), System.Windows.Forms.TextBox).Text) AndAlso CType(큲(), System.Windows.Forms.TextBox).Text = 0 Then
                                         CType(퀲(), System.Windows.Forms.TextBox).Text = dblDefaultProtection
@@ -281,7 +281,7 @@ Namespace OrderEntry
                     큨().Enabled = True
                     ' The trigger field is editable for every type outside the limit, market and
                     ' block deal branch. In every mode except 2, its text is reset to a.fn.큨().
-                    If Not 퀻퀪.Mode = 2 Then
+                    If Not mobjCashOrderEntry.Mode = 2 Then
                         CType(큨(), System.Windows.Forms.TextBox).Text = a.fn.큨()
                     End If
                 End If
@@ -303,12 +303,12 @@ Namespace OrderEntry
         )
             Dim dblTickSize As Double = 0
             Try
-                If Not 퀻퀪.SecurityInfo Is Nothing Then
-                    dblTickSize = Double.Parse(퀻퀪.SecurityInfo.TickSize.ToString()) / 100
+                If Not mobjCashOrderEntry.SecurityInfo Is Nothing Then
+                    dblTickSize = Double.Parse(mobjCashOrderEntry.SecurityInfo.TickSize.ToString()) / 100
                 Else
-                    퀻퀪.SetScriptInfoDetails()
-                    If Not 퀻퀪.SecurityInfo Is Nothing Then
-                        dblTickSize = Double.Parse(퀻퀪.SecurityInfo.TickSize.ToString()) / 100
+                    mobjCashOrderEntry.SetScriptInfoDetails()
+                    If Not mobjCashOrderEntry.SecurityInfo Is Nothing Then
+                        dblTickSize = Double.Parse(mobjCashOrderEntry.SecurityInfo.TickSize.ToString()) / 100
                     End If
                 End If
 
@@ -370,8 +370,8 @@ Namespace OrderEntry
                 ' The token and tick size are logged with the message so a failed step can be
                 ' traced to its security.
                 Infrastructure.Logger.WriteLog(a.fn.퀮큇() & ex.Message)
-                If Not 퀻퀪.SecurityInfo Is Nothing Then
-                    Infrastructure.Logger.WriteLog(a.fn.퀮퀸() & CStr(퀻퀪.SecurityInfo.Token))
+                If Not mobjCashOrderEntry.SecurityInfo Is Nothing Then
+                    Infrastructure.Logger.WriteLog(a.fn.퀮퀸() & CStr(mobjCashOrderEntry.SecurityInfo.Token))
                 End If
                 Infrastructure.Logger.WriteLog(a.fn.퀌큔() & CStr(dblTickSize))
             End Try
@@ -387,12 +387,12 @@ Namespace OrderEntry
         )
             Dim dblTickSize As Double = 0
             Try
-                If Not 퀻퀪.SecurityInfo Is Nothing Then
-                    dblTickSize = Double.Parse(퀻퀪.SecurityInfo.TickSize.ToString()) / 100
+                If Not mobjCashOrderEntry.SecurityInfo Is Nothing Then
+                    dblTickSize = Double.Parse(mobjCashOrderEntry.SecurityInfo.TickSize.ToString()) / 100
                 Else
-                    퀻퀪.SetScriptInfoDetails()
-                    If Not 퀻퀪.SecurityInfo Is Nothing Then
-                        dblTickSize = Double.Parse(퀻퀪.SecurityInfo.TickSize.ToString()) / 100
+                    mobjCashOrderEntry.SetScriptInfoDetails()
+                    If Not mobjCashOrderEntry.SecurityInfo Is Nothing Then
+                        dblTickSize = Double.Parse(mobjCashOrderEntry.SecurityInfo.TickSize.ToString()) / 100
                     End If
                 End If
 
@@ -438,8 +438,8 @@ Namespace OrderEntry
 
             Catch ex As Exception
                 Infrastructure.Logger.WriteLog(a.fn.퀮큍() & ex.Message)
-                If Not 퀻퀪.SecurityInfo Is Nothing Then
-                    Infrastructure.Logger.WriteLog(a.fn.퀮퀸() & CStr(퀻퀪.SecurityInfo.Token))
+                If Not mobjCashOrderEntry.SecurityInfo Is Nothing Then
+                    Infrastructure.Logger.WriteLog(a.fn.퀮퀸() & CStr(mobjCashOrderEntry.SecurityInfo.Token))
                 End If
                 Infrastructure.Logger.WriteLog(a.fn.퀌큔() & CStr(dblTickSize))
             End Try

@@ -13,7 +13,7 @@ Partial Public Class BuySellFuturesControl
 #Region "Variable Declaration"
     Private 큟퀙 As BusinessLogic
     Private 큟큂 As Boolean
-    Private 큟큙 As DerivativesOrderEntry
+    Private mobjDerivativesOrderEntry As DerivativesOrderEntry
 
     ''' <summary>
     ''' this variable is used to store temporarily previous orders backoffice id
@@ -33,51 +33,51 @@ Partial Public Class BuySellFuturesControl
 #Region "Function"
     Private Sub OnLotSizeChanged(ByVal e As Object, ByVal m As EventArgs)
         ' Raised before the quantity is recalculated, and only in this mode.
-        If 큟큙.Mode = BuySellControlBase.ORDERENTRYMODES.LIMITMODE_WITH_QUANTITY_IN_LOTS_AND_REMAINING_QUANTITY Then
+        If mobjDerivativesOrderEntry.Mode = BuySellControlBase.ORDERENTRYMODES.LIMITMODE_WITH_QUANTITY_IN_LOTS_AND_REMAINING_QUANTITY Then
             RaiseEvent QuantityChanged(Me, 퀏.Text)
         End If
 
-        If (Not 큟큙.ContractInfo Is Nothing) Then
+        If (Not mobjDerivativesOrderEntry.ContractInfo Is Nothing) Then
             ' Stays 1 unless a branch below reads a lot size from the contract.
             Dim intBoardLot As Integer = 1
 
-            If (큟큙.Exchange = Constants.General.EX_MCX OrElse 큟큙.Exchange = Constants.General.EX_NCDEX) Then
+            If (mobjDerivativesOrderEntry.Exchange = Constants.General.EX_MCX OrElse mobjDerivativesOrderEntry.Exchange = Constants.General.EX_NCDEX) Then
                 If (큱.Text <> Label_QUANTITY_TEXT) Then
                     큱.Text = Label_QUANTITY_TEXT
                 End If
                 ' NCDEX copies 퀏 unchanged but still takes the board lot for rounding.
-                If (큟큙.Exchange = Constants.General.EX_NCDEX) Then
+                If (mobjDerivativesOrderEntry.Exchange = Constants.General.EX_NCDEX) Then
                     퀵.Text = 퀏.Text
                     ' Fix drops any fraction of the lot size, e.g. 2.5 becomes 2.
-                    intBoardLot = CInt(Fix(큟큙.ContractInfo.BoardLotQuantity))
+                    intBoardLot = CInt(Fix(mobjDerivativesOrderEntry.ContractInfo.BoardLotQuantity))
                 Else
                     If (Not String.IsNullOrEmpty(퀏.Text.Trim())) Then
-                        퀵.Text = CDbl(퀏.Text) * 큟큙.ContractInfo.BoardLotQuantity
-                        intBoardLot = CInt(Fix(큟큙.ContractInfo.BoardLotQuantity))
+                        퀵.Text = CDbl(퀏.Text) * mobjDerivativesOrderEntry.ContractInfo.BoardLotQuantity
+                        intBoardLot = CInt(Fix(mobjDerivativesOrderEntry.ContractInfo.BoardLotQuantity))
                     End If
                 End If
-            ElseIf (큟큙.Exchange = Constants.General.EX_ZALVITRO AndAlso 큟큙.Market = Constants.General.MKT_COMMODITIES) Then
+            ElseIf (mobjDerivativesOrderEntry.Exchange = Constants.General.EX_ZALVITRO AndAlso mobjDerivativesOrderEntry.Market = Constants.General.MKT_COMMODITIES) Then
                 If (큱.Text <> Label_QUANTITY_TEXT) Then
                     큱.Text = Label_QUANTITY_TEXT
                 End If
                 If Not String.IsNullOrEmpty(퀏.Text.Trim()) Then
-                    퀵.Text = CDbl(퀏.Text) * 큟큙.ContractInfo.BoardLotQuantity
-                    intBoardLot = CInt(Fix(큟큙.ContractInfo.BoardLotQuantity))
+                    퀵.Text = CDbl(퀏.Text) * mobjDerivativesOrderEntry.ContractInfo.BoardLotQuantity
+                    intBoardLot = CInt(Fix(mobjDerivativesOrderEntry.ContractInfo.BoardLotQuantity))
                 End If
-            ElseIf (큟큙.Exchange = Constants.General.EX_NSE AndAlso 큟큙.Market = Constants.General.MKT_COMMODITIES) Then
+            ElseIf (mobjDerivativesOrderEntry.Exchange = Constants.General.EX_NSE AndAlso mobjDerivativesOrderEntry.Market = Constants.General.MKT_COMMODITIES) Then
                 If (큱.Text <> Label_QUANTITY_TEXT) Then
                     큱.Text = Label_QUANTITY_TEXT
                 End If
                 ' Only this branch checks IsNumeric, and it multiplies by TradingLot rather than
                 ' BoardLotQuantity.
                 If (Not String.IsNullOrEmpty(퀏.Text.Trim())) And (IsNumeric(퀏.Text.Trim())) Then
-                    퀵.Text = CDbl(퀏.Text) * 큟큙.ContractInfo.TradingLot
-                    intBoardLot = CInt(Fix(큟큙.ContractInfo.TradingLot))
+                    퀵.Text = CDbl(퀏.Text) * mobjDerivativesOrderEntry.ContractInfo.TradingLot
+                    intBoardLot = CInt(Fix(mobjDerivativesOrderEntry.ContractInfo.TradingLot))
                 End If
-            ElseIf (큟큙.Exchange = Constants.General.EX_ZALVITRO AndAlso (큟큙.Market = Constants.General.MKT_DERIVATIVE)) Then
-                intBoardLot = CInt(Fix(큟큙.ContractInfo.BoardLotQuantity))
+            ElseIf (mobjDerivativesOrderEntry.Exchange = Constants.General.EX_ZALVITRO AndAlso (mobjDerivativesOrderEntry.Market = Constants.General.MKT_DERIVATIVE)) Then
+                intBoardLot = CInt(Fix(mobjDerivativesOrderEntry.ContractInfo.BoardLotQuantity))
             Else
-                If 큟큙.Market = Constants.General.MKT_CURRENCY Then
+                If mobjDerivativesOrderEntry.Market = Constants.General.MKT_CURRENCY Then
                     If 큱.Text <> Label_QUANTITY_TEXT Then
                         큱.Text = Label_QUANTITY_TEXT
                     End If
@@ -94,16 +94,16 @@ Partial Public Class BuySellFuturesControl
             ' Board-lot rounding below applies only to DGCX, NSE, ZALVITRO, USE or MCX orders in the
             ' currency or commodities markets; every other case, and MCX commodities, rounds to a
             ' lot of 1.
-            If (Not (큟퀙.EMS.GetExchangeId(큕.Text) <> Constants.General.EX_MCX_VALUE AndAlso 큟퀙.EMS.GetExchangeId(큕.Text) <> Constants.General.EX_DGCX_VALUE AndAlso 큟퀙.EMS.GetExchangeId(큕.Text) <> Constants.General.EX_NSE_VALUE AndAlso 큟퀙.EMS.GetExchangeId(큕.Text) <> Constants.General.EX_ZALVITRO_VALUE AndAlso 큟퀙.EMS.GetExchangeId(큕.Text) <> Global.큕.퀭.gobjSessionEMS.GetExchangeId(Constants.General.EX_USE) OrElse (큟퀙.EMS.GetMarketId(큟큙.Market) <> Constants.General.MKT_CURRENCY_VALUE AndAlso 큟퀙.EMS.GetMarketId(큟큙.Market) <> Constants.General.MKT_COMMODITIES_VALUE)) OrElse (큟퀙.EMS.GetExchangeId(큕.Text) = Constants.General.EX_MCX_VALUE AndAlso 큟퀙.EMS.GetMarketId(큟큙.Market) = Constants.General.MKT_COMMODITIES_VALUE)) Then
+            If (Not (큟퀙.EMS.GetExchangeId(큕.Text) <> Constants.General.EX_MCX_VALUE AndAlso 큟퀙.EMS.GetExchangeId(큕.Text) <> Constants.General.EX_DGCX_VALUE AndAlso 큟퀙.EMS.GetExchangeId(큕.Text) <> Constants.General.EX_NSE_VALUE AndAlso 큟퀙.EMS.GetExchangeId(큕.Text) <> Constants.General.EX_ZALVITRO_VALUE AndAlso 큟퀙.EMS.GetExchangeId(큕.Text) <> Global.큕.퀭.gobjSessionEMS.GetExchangeId(Constants.General.EX_USE) OrElse (큟퀙.EMS.GetMarketId(mobjDerivativesOrderEntry.Market) <> Constants.General.MKT_CURRENCY_VALUE AndAlso 큟퀙.EMS.GetMarketId(mobjDerivativesOrderEntry.Market) <> Constants.General.MKT_COMMODITIES_VALUE)) OrElse (큟퀙.EMS.GetExchangeId(큕.Text) = Constants.General.EX_MCX_VALUE AndAlso 큟퀙.EMS.GetMarketId(mobjDerivativesOrderEntry.Market) = Constants.General.MKT_COMMODITIES_VALUE)) Then
                 intBoardLot = 1
             End If
 
             'calculation to set RemainingQuantity
-            If (큟큙.Exchange <> Constants.General.EX_NSE OrElse 큟큙.Market <> Constants.General.MKT_DERIVATIVE) Then
+            If (mobjDerivativesOrderEntry.Exchange <> Constants.General.EX_NSE OrElse mobjDerivativesOrderEntry.Market <> Constants.General.MKT_DERIVATIVE) Then
                 Dim dblPercent As Double = 0
                 ' A blank or non-positive preference at index 19 leaves 퀐 as it was.
-                If (Not String.IsNullOrEmpty(큟큙.OrderPrefSettings(19).Trim())) Then
-                    dblPercent = CDbl(큟큙.OrderPrefSettings(19))
+                If (Not String.IsNullOrEmpty(mobjDerivativesOrderEntry.OrderPrefSettings(19).Trim())) Then
+                    dblPercent = CDbl(mobjDerivativesOrderEntry.OrderPrefSettings(19))
                 End If
                 If dblPercent > 0 Then
                     If Not String.IsNullOrEmpty(퀏.Text.Trim()) Then
@@ -115,7 +115,7 @@ Partial Public Class BuySellFuturesControl
                             ' 8, then 10; 25% of 10 gives 3, which is raised to 5.
                             intPendingQty = System.Math.Ceiling(intSellQty * (dblPercent / 100))
                             ' MCX orders are never rounded to the board lot here.
-                            If 큟큙.Exchange <> Constants.General.EX_MCX Then
+                            If mobjDerivativesOrderEntry.Exchange <> Constants.General.EX_MCX Then
                                 Dim intMod As Integer = intPendingQty Mod intBoardLot
                                 If intMod <> 0 Then
                                     If intPendingQty < intBoardLot Then
@@ -143,7 +143,7 @@ Partial Public Class BuySellFuturesControl
         Me.DoubleBuffered = True
 
         ' Lots-only mode keeps the back-office and product fields as they are.
-        If 큟큙.Mode = BuySellControlBase.ORDERENTRYMODES.LIMITMODE_WITH_QUANTITY_IN_LOTS Then
+        If mobjDerivativesOrderEntry.Mode = BuySellControlBase.ORDERENTRYMODES.LIMITMODE_WITH_QUANTITY_IN_LOTS Then
             Exit Sub
         End If
 

@@ -4,35 +4,35 @@ Namespace 큕
 Partial Module 퀭
 
 
-    Public Sub 퀗()
-        ' 퀔퀳 is set only after both values are read and converted. A stored value that CBool
+    Public Sub ReadFitToColumnSettingsFromSql()
+        ' gblnFitToColumnSettingsRead is set only after both values are read and converted. A stored value that CBool
         ' cannot parse throws after gblnFitToColumnSetting may already have been updated, and the error is logged.
         Try
             gblnFitToColumnSetting = CBool(Global.UserSettingsSQL.GetValueFromKey(gobjUserSettingsSqlConn, Global.UserSettingsSQL.FitToColumn, CStr(False)))
             gblnFitToHeaderDataSetting = CBool(Global.UserSettingsSQL.GetValueFromKey(gobjUserSettingsSqlConn, Global.UserSettingsSQL.FitToHeaderData, CStr(False)))
-            퀔퀳 = True
+            gblnFitToColumnSettingsRead = True
         Catch ex As Exception
             Infrastructure.Logger.WriteLog(fn.퀽큭() & ex.Message)
         End Try
     End Sub
     ''' <summary>
-    ''' This matches 퀧 but reads through UserSettings with gobjUserSettingsSQLiteConn instead of UserSettingsSQL. 큖 closes,
+    ''' This matches ReadFitToColumnAllSettingsFromSql but reads through UserSettings with gobjUserSettingsSQLiteConn instead of UserSettingsSQL. 큖 closes,
     ''' disposes and clears gobjUserSettingsSQLiteConn.
     ''' </summary>
-    Public Sub 큂()
+    Public Sub ReadFitToColumnAllSettingsFromSQLite()
         Try
             gblnFitToColumnAllSetting = CBool(Global.UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, Global.UserSettings.FitToColumnAll, CStr(False)))
             gblnFitToHeaderDataAllSetting = CBool(Global.UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, Global.UserSettings.FitToHeaderDataAll, CStr(False)))
-            퀔쿻 = True
+            gblnFitToColumnAllSettingsRead = True
         Catch ex As Exception
             Infrastructure.Logger.WriteLog(fn.큈큕() & ex.Message)
         End Try
     End Sub
-    Public Sub 퀧()
+    Public Sub ReadFitToColumnAllSettingsFromSql()
         Try
             gblnFitToColumnAllSetting = CBool(Global.UserSettingsSQL.GetValueFromKey(gobjUserSettingsSqlConn, Global.UserSettingsSQL.FitToColumnAll, CStr(False)))
             gblnFitToHeaderDataAllSetting = CBool(Global.UserSettingsSQL.GetValueFromKey(gobjUserSettingsSqlConn, Global.UserSettingsSQL.FitToHeaderDataAll, CStr(False)))
-            퀔쿻 = True
+            gblnFitToColumnAllSettingsRead = True
         Catch ex As Exception
             Infrastructure.Logger.WriteLog(fn.큈퀫() & ex.Message)
         End Try

@@ -38,8 +38,8 @@ Partial Module 퀭
     Public 퀔퀨 As Hashtable
     Public gobjSessionBusinessLogic As Utilities.BusinessLogic
 
-    Private 퀿퀢() As String
-    Private 퀿퀊() As String
+    Private mstrRequestFieldNames() As String
+    Private mstrRequestFieldDefaults() As String
 
 #End Region
 
@@ -436,63 +436,63 @@ Partial Module 퀭
     ''' Fills request parameter names by EnumRequestData position. The array must already hold a
     ''' slot for every enum value.
     ''' </summary>
-    Private Sub 퀎()
+    Private Sub FillRequestFieldNames()
 
-        퀿퀢(EnumRequestData.Exchange) = Constants.SearchConstants.PARAMEXCHANGE
-        퀿퀢(EnumRequestData.Segment) = Constants.SearchConstants.PARAMSEGMENT
-        퀿퀢(EnumRequestData.Symbol) = Constants.SearchConstants.PARAMSYMBOL
-        퀿퀢(EnumRequestData.Token) = Constants.SearchConstants.PARAMTOKEN
-        퀿퀢(EnumRequestData.Market) = Constants.SearchConstants.PARAMMARKET
-        퀿퀢(EnumRequestData.Series) = Constants.SearchConstants.PARAMSERIES
-        퀿퀢(EnumRequestData.InstrumentType) = Constants.SearchConstants.PARAMINSTRUMENTTYPE
-        퀿퀢(EnumRequestData.OptionType) = Constants.SearchConstants.PARAMOPTIONTYPE
-        퀿퀢(EnumRequestData.User) = Constants.SearchConstants.PARAMUSER
-        퀿퀢(EnumRequestData.Account) = Constants.SearchConstants.PARAMACCOUNT
-        퀿퀢(EnumRequestData.Intraday) = Constants.SearchConstants.PARAMINTRADAY
-        퀿퀢(EnumRequestData.BuySellIndicator) = Constants.SearchConstants.PARAMBUYSELLINDICATOR
-        퀿퀢(EnumRequestData.Group) = Constants.SearchConstants.PARAMGROUP
-        퀿퀢(EnumRequestData.BookType) = Constants.OrderBean.f_BookType
-        퀿퀢(EnumRequestData.Aggregate) = Constants.SearchConstants.PARAMAGGREGATE
-        퀿퀢(EnumRequestData.Status) = Constants.OrderBean.f_Status
-        퀿퀢(EnumRequestData.ExpiryDate) = Constants.SearchConstants.PARAMEXPIRYDATE
-        퀿퀢(EnumRequestData.OrderNumber) = Constants.SearchConstants.PARAMORDERNUMBER
-        퀿퀢(EnumRequestData.ApplicableMarginBuy) = a.fn.퀽퀮()
-        퀿퀢(EnumRequestData.ApplicableMarginSell) = a.fn.퀽큩()
+        mstrRequestFieldNames(EnumRequestData.Exchange) = Constants.SearchConstants.PARAMEXCHANGE
+        mstrRequestFieldNames(EnumRequestData.Segment) = Constants.SearchConstants.PARAMSEGMENT
+        mstrRequestFieldNames(EnumRequestData.Symbol) = Constants.SearchConstants.PARAMSYMBOL
+        mstrRequestFieldNames(EnumRequestData.Token) = Constants.SearchConstants.PARAMTOKEN
+        mstrRequestFieldNames(EnumRequestData.Market) = Constants.SearchConstants.PARAMMARKET
+        mstrRequestFieldNames(EnumRequestData.Series) = Constants.SearchConstants.PARAMSERIES
+        mstrRequestFieldNames(EnumRequestData.InstrumentType) = Constants.SearchConstants.PARAMINSTRUMENTTYPE
+        mstrRequestFieldNames(EnumRequestData.OptionType) = Constants.SearchConstants.PARAMOPTIONTYPE
+        mstrRequestFieldNames(EnumRequestData.User) = Constants.SearchConstants.PARAMUSER
+        mstrRequestFieldNames(EnumRequestData.Account) = Constants.SearchConstants.PARAMACCOUNT
+        mstrRequestFieldNames(EnumRequestData.Intraday) = Constants.SearchConstants.PARAMINTRADAY
+        mstrRequestFieldNames(EnumRequestData.BuySellIndicator) = Constants.SearchConstants.PARAMBUYSELLINDICATOR
+        mstrRequestFieldNames(EnumRequestData.Group) = Constants.SearchConstants.PARAMGROUP
+        mstrRequestFieldNames(EnumRequestData.BookType) = Constants.OrderBean.f_BookType
+        mstrRequestFieldNames(EnumRequestData.Aggregate) = Constants.SearchConstants.PARAMAGGREGATE
+        mstrRequestFieldNames(EnumRequestData.Status) = Constants.OrderBean.f_Status
+        mstrRequestFieldNames(EnumRequestData.ExpiryDate) = Constants.SearchConstants.PARAMEXPIRYDATE
+        mstrRequestFieldNames(EnumRequestData.OrderNumber) = Constants.SearchConstants.PARAMORDERNUMBER
+        mstrRequestFieldNames(EnumRequestData.ApplicableMarginBuy) = a.fn.퀽퀮()
+        mstrRequestFieldNames(EnumRequestData.ApplicableMarginSell) = a.fn.퀽큩()
 
     End Sub
 
     ''' <summary>
-    ''' Default values for the same positions as the names set in 퀎. The two arrays must stay
+    ''' Default values for the same positions as the names set in FillRequestFieldNames. The two arrays must stay
     ''' aligned.
     ''' </summary>
-    Private Sub 퀿()
+    Private Sub FillRequestFieldDefaults()
 
-        퀿퀊(EnumRequestData.Exchange) = 0
-        퀿퀊(EnumRequestData.Segment) = 0
-        퀿퀊(EnumRequestData.Symbol) = a.fn.퀈()
-        퀿퀊(EnumRequestData.Token) = a.fn.퀈()
-        퀿퀊(EnumRequestData.Market) = 0
-        퀿퀊(EnumRequestData.Series) = a.fn.퀈()
-        퀿퀊(EnumRequestData.InstrumentType) = a.fn.퀈()
-        퀿퀊(EnumRequestData.OptionType) = a.fn.퀈()
-        퀿퀊(EnumRequestData.User) = gobjSessionLoginDetails.UserLoginId
-        퀿퀊(EnumRequestData.Account) = gobjSessionLoginDetails.UserLoginId
-        퀿퀊(EnumRequestData.Intraday) = a.fn.퀈()
-        퀿퀊(EnumRequestData.BuySellIndicator) = a.fn.퀈()
-        퀿퀊(EnumRequestData.Group) = a.fn.퀈()
-        퀿퀊(EnumRequestData.BookType) = a.fn.퀈()
-        퀿퀊(EnumRequestData.Aggregate) = a.fn.퀈()
-        퀿퀊(EnumRequestData.Status) = a.fn.퀈()
-        퀿퀊(EnumRequestData.ExpiryDate) = a.fn.퀈()
-        퀿퀊(EnumRequestData.OrderNumber) = a.fn.퀈()
-        퀿퀊(EnumRequestData.ApplicableMarginBuy) = a.fn.퀽퀮()
-        퀿퀊(EnumRequestData.ApplicableMarginSell) = a.fn.퀽큩()
+        mstrRequestFieldDefaults(EnumRequestData.Exchange) = 0
+        mstrRequestFieldDefaults(EnumRequestData.Segment) = 0
+        mstrRequestFieldDefaults(EnumRequestData.Symbol) = a.fn.퀈()
+        mstrRequestFieldDefaults(EnumRequestData.Token) = a.fn.퀈()
+        mstrRequestFieldDefaults(EnumRequestData.Market) = 0
+        mstrRequestFieldDefaults(EnumRequestData.Series) = a.fn.퀈()
+        mstrRequestFieldDefaults(EnumRequestData.InstrumentType) = a.fn.퀈()
+        mstrRequestFieldDefaults(EnumRequestData.OptionType) = a.fn.퀈()
+        mstrRequestFieldDefaults(EnumRequestData.User) = gobjSessionLoginDetails.UserLoginId
+        mstrRequestFieldDefaults(EnumRequestData.Account) = gobjSessionLoginDetails.UserLoginId
+        mstrRequestFieldDefaults(EnumRequestData.Intraday) = a.fn.퀈()
+        mstrRequestFieldDefaults(EnumRequestData.BuySellIndicator) = a.fn.퀈()
+        mstrRequestFieldDefaults(EnumRequestData.Group) = a.fn.퀈()
+        mstrRequestFieldDefaults(EnumRequestData.BookType) = a.fn.퀈()
+        mstrRequestFieldDefaults(EnumRequestData.Aggregate) = a.fn.퀈()
+        mstrRequestFieldDefaults(EnumRequestData.Status) = a.fn.퀈()
+        mstrRequestFieldDefaults(EnumRequestData.ExpiryDate) = a.fn.퀈()
+        mstrRequestFieldDefaults(EnumRequestData.OrderNumber) = a.fn.퀈()
+        mstrRequestFieldDefaults(EnumRequestData.ApplicableMarginBuy) = a.fn.퀽퀮()
+        mstrRequestFieldDefaults(EnumRequestData.ApplicableMarginSell) = a.fn.퀽큩()
     End Sub
 
     ''' <summary>
     ''' Write the business logic collection to file
     ''' </summary>
-    Public Sub 큆()
+    Public Sub WriteBusinessLogicToFile()
         Try
             ' FileMode.Create overwrites an existing file.
             Dim fs As System.IO.FileStream = New System.IO.FileStream(Application.StartupPath & a.fn.퀽큄(), System.IO.FileMode.Create)
@@ -518,7 +518,7 @@ Partial Module 퀭
                 ' Deleting first means a save that fails cannot leave an earlier copy behind.
                 File.Delete(Application.StartupPath & a.fn.퀽큄())
             End If
-            큆()
+            WriteBusinessLogicToFile()
             If 퀔큪 > 0 Then
                 Try
                     ' GetProcessById throws when no process has that id, and that path resets the

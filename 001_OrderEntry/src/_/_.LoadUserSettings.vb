@@ -14,7 +14,7 @@ Partial Module 퀭
     ''' Loads every saved preference for the signed-in user into shared state. The reads run in a
     ''' fixed order, so a failure part-way leaves the later values at whatever they held before.
     ''' </summary>
-    Public Sub 큐()
+    Public Sub LoadUserSettingsFromSQLite()
 
         Try
             ' The settings table must be opened for this user before any GetValueFromKey call

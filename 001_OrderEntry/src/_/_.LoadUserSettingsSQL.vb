@@ -16,7 +16,7 @@ Namespace 큕
         ''' Reads the stored preferences into module and shared state under one Try. A failure
         ''' partway through leaves the earlier values assigned and the later ones as they were.
         ''' </summary>
-        Public Sub 퀤()
+        Public Sub LoadUserSettingsFromSql()
             Try
                 UserSettingsSQL.OpenTable(gobjUserSettingsSqlConn, gobjSessionLoginDetails.UserId)
 
@@ -252,15 +252,15 @@ Namespace 큕
         End Sub
 
         ''' <summary>
-        ''' 퀔퀳 is set to True only after both fit options are read without error.
+        ''' gblnFitToColumnSettingsRead is set to True only after both fit options are read without error.
         ''' </summary>
-        Public Sub 퀛()
+        Public Sub ReadFitToColumnSettingsFromSQLite()
             Try
                 gblnFitToColumnSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.FitToColumn, CStr(False))
                 gblnFitToHeaderDataSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.FitToHeaderData, CStr(False))
-                퀔퀳 = True
+                gblnFitToColumnSettingsRead = True
             Catch ex As Exception
-                ' On failure 퀔퀳 keeps its previous value.
+                ' On failure gblnFitToColumnSettingsRead keeps its previous value.
                 Infrastructure.Logger.WriteLog(퀓립븍계(31) & ex.Message)
             End Try
 

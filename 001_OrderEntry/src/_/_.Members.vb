@@ -73,8 +73,8 @@ Partial Friend Module 퀭
     Public 퀔퀯 As String
     Public DelayInScripSearch As Long = 2
     Public 퀶 As Long = 2
-    Public 퀔퀳 As Boolean
-    Public 퀔쿻 As Boolean
+    Public gblnFitToColumnSettingsRead As Boolean
+    Public gblnFitToColumnAllSettingsRead As Boolean
     Public 퀚큷 As Boolean
     Public 퀚퀙 As Boolean
     Public 쿾퀨 As Boolean

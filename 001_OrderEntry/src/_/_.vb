@@ -409,7 +409,7 @@ Partial Friend Module 퀭
     ''' The helper disconnects first, and then the shared masters connection is closed if it is
     ''' still open.
     ''' </summary>
-    Public Function 큱() As Boolean
+    Public Function CloseMastersConnections() As Boolean
         Try
             If Not gobjSessionScript Is Nothing Then gobjSessionScript.DisConnectMasters()
             If Not Utilities.UtilitiesHelper.UtilityScript.MastersConnection Is Nothing AndAlso Utilities.UtilitiesHelper.UtilityScript.MastersConnection.State <> ConnectionState.Closed Then
@@ -424,7 +424,7 @@ Partial Friend Module 퀭
         End Try
     End Function
 
-    Public Function 퀟() As Boolean
+    Public Function CloseMastersConnectionsSql() As Boolean
         Try
             If Not gobjSessionScriptSql Is Nothing Then gobjSessionScriptSql.DisConnectMasters()
 
@@ -435,7 +435,7 @@ Partial Friend Module 퀭
         End Try
     End Function
 
-    Public Function 큶() As Boolean
+    Public Function CloseScreensSQLiteConn() As Boolean
         Try
             If Not gobjScreensSQLiteConn Is Nothing Then
                 If gobjScreensSQLiteConn.State <> ConnectionState.Closed Then

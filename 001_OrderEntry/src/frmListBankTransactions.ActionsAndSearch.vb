@@ -280,12 +280,12 @@ Partial Public Class frmListBankTransactions
 
     Private Sub AddColInListView()
         ' Listing runs on a thread-pool task, so this returns before the list is filled. With a
-        ' client or back-office connection the column settings of 퀡퀖 are applied first. Otherwise
+        ' client or back-office connection the column settings of mobjOrderScreenSQL are applied first. Otherwise
         ' the list is requested with its first flag set and the summary is refreshed.
         System.Threading.Tasks.Task.Factory.StartNew(
             Sub()
                 If IntoMSClientConnStatusForCurrentLoggedInUser OrElse HaveBackOfficeConn Then
-                    퀡퀖.ColumnSettingChanged()
+                    mobjOrderScreenSQL.ColumnSettingChanged()
                     ListPaymnts(False, True, FunctionODNO.EMPTY, FunctionODNO.EMPTY, FunctionODNO.EMPTY, FunctionODNO.EMPTY, FunctionODNO.EMPTY, FunctionODNO.EMPTY, Nothing)
                 Else
                     ListPaymnts(True, True, FunctionODNO.EMPTY, FunctionODNO.EMPTY, FunctionODNO.EMPTY, FunctionODNO.EMPTY, FunctionODNO.EMPTY, FunctionODNO.EMPTY, Nothing)
@@ -296,10 +296,10 @@ Partial Public Class frmListBankTransactions
 
     Private Sub AddColSettingInListView()
         Try
-            ' Does nothing when 퀡큋 was never set, and any error from applying column settings is
+            ' Does nothing when mobjTradeScreenSQL was never set, and any error from applying column settings is
             ' ignored.
-            If 퀡큋 IsNot Nothing Then
-                퀡큋.ColumnSettingChanged()
+            If mobjTradeScreenSQL IsNot Nothing Then
+                mobjTradeScreenSQL.ColumnSettingChanged()
             End If
         Catch ex As Exception
 

@@ -15,9 +15,9 @@ Partial Public Class frmListBankTransactions
 
 #Region "Member Variables..."
 
-    Private 퀡큮 As TemporaryMW
-    Private 퀡퀉 As SearchEventArgs
-    Private 퀡큦 As Utilities.ScriptCollection
+    Private mobjOrderBookMW As TemporaryMW
+    Private mobjScriptSearchArgs As SearchEventArgs
+    Private mobjSelectedScripts As Utilities.ScriptCollection
 
     Private Declare Function SetFocusAPI Lib "user32" Alias "SetFocus" (ByVal hwnd As IntPtr) As IntPtr
 
@@ -590,9 +590,9 @@ Partial Public Class frmListBankTransactions
             GetSelectedOrders()
 
             ' The window opens only when at least one selected row resolved to a known contract.
-            If 퀡큦 IsNot Nothing AndAlso 퀡큦.Count > Constants.General.ZERO Then
-                퀡퀉 = New SearchEventArgs(퀡큦, Nothing, Constants.General.EMPTY)
-                Me.퀡큮 = New TemporaryMW(FastTrade.Menu.Constants.OrderBookWindow, 퀡퀉, FastTrade.Menu.Constants.OrderBookWindow, False, False, True)
+            If mobjSelectedScripts IsNot Nothing AndAlso mobjSelectedScripts.Count > Constants.General.ZERO Then
+                mobjScriptSearchArgs = New SearchEventArgs(mobjSelectedScripts, Nothing, Constants.General.EMPTY)
+                Me.mobjOrderBookMW = New TemporaryMW(FastTrade.Menu.Constants.OrderBookWindow, mobjScriptSearchArgs, FastTrade.Menu.Constants.OrderBookWindow, False, False, True)
 
             End If
 
@@ -600,7 +600,7 @@ Partial Public Class frmListBankTransactions
     End Sub
 
     ''' <summary>
-    ''' This fills 퀡큦 as a side effect and always returns Nothing, so callers read 퀡큦 instead of the
+    ''' This fills mobjSelectedScripts as a side effect and always returns Nothing, so callers read mobjSelectedScripts instead of the
     ''' return value.
     ''' </summary>
     Private Function GetSelectedOrders() As ScriptCollection
@@ -623,9 +623,9 @@ Partial Public Class frmListBankTransactions
         stringArrMarket = CombinedListView.GetAllTheSelectedValues(CType(MyBase.GetValue(KeyMapConstants.MARKET, Constants.General.EMPTY), FormColumnMap).ActualColumnName)
         stringArrToken = CombinedListView.GetAllTheSelectedValues(CType(MyBase.GetValue(KeyMapConstants.TOKEN, Constants.General.EMPTY), FormColumnMap).ActualColumnName)
 
-        퀡큦 = New Utilities.ScriptCollection
+        mobjSelectedScripts = New Utilities.ScriptCollection
 
-        ' 퀡큦 has already been replaced, so a failed selection leaves it empty rather than holding
+        ' mobjSelectedScripts has already been replaced, so a failed selection leaves it empty rather than holding
         ' an earlier selection. The three arrays are read as parallel, indexed by the exchange
         ' array's length.
         If stringArrExchange(0) Is Nothing OrElse stringArrMarket(0) Is Nothing OrElse stringArrToken(0) Is Nothing Then
@@ -646,7 +646,7 @@ Partial Public Class frmListBankTransactions
                         objSymbolKeys.Add(strCOMPLEXKey)
                         objScript = FastTrade.Scripts.GetScript(CInt(strExchange), CLng(strToken), CInt(strMarket))
                         If objScript IsNot Nothing Then
-                            퀡큦.Add(objScript)
+                            mobjSelectedScripts.Add(objScript)
                         End If
                     End If
                 End If

@@ -12,8 +12,8 @@ Partial Public Class frmListBankTransactions
     Private 퀡퀛() As String
     Private 퀡퀗() As String
     Public Event ResendTransEvent As ResendTransEventEventHandler
-    Private 퀡퀖 As LocalDb.ScreenSQL
-    Private 퀡큋 As LocalDb.ScreenSQL
+    Private mobjOrderScreenSQL As LocalDb.ScreenSQL
+    Private mobjTradeScreenSQL As LocalDb.ScreenSQL
     ''' <summary>The status filter's codes and texts, those of the order book whose screen this one copies.</summary>
     Public mStrStatus(,) As String = {{Constants.General.FILTER_ANY_VALUE, Constants.General.ALL}, {"1", "PENDING"}, {"2", "PART TRADED"}, {"3", "TRADED"}, {"4", "REJECTED"}, {"5", "CANCELLED"}}
     Private 퀡퀻 As Boolean
@@ -419,10 +419,10 @@ Partial Public Class frmListBankTransactions
 
                     ' The reader is created once, on first use, so its connection handler is
                     ' attached only once.
-                    If 퀡퀖 Is Nothing Then
-                        퀡퀖 = New LocalDb.ScreenSQL(Global.큕.퀭.gobjSessionLoginDetails.UserId, Constants.ScreenConstants.SCREEN_LIST_ORDER, Global.큕.퀭.gobjScreensSqlConn, Global.큕.퀭.gobjUserSettingsSqlConn)
-                        AddHandler 퀡퀖.GetDatabaseConnection, AddressOf Me.GetLocalDbReference
-                        퀡퀖.NameLocationMap = 퀡퀱 'Note: At the time of initializing we need to sent NameLocationMap for both the cases. If Security has same Location , then ImportBook for Security can by pass
+                    If mobjOrderScreenSQL Is Nothing Then
+                        mobjOrderScreenSQL = New LocalDb.ScreenSQL(Global.큕.퀭.gobjSessionLoginDetails.UserId, Constants.ScreenConstants.SCREEN_LIST_ORDER, Global.큕.퀭.gobjScreensSqlConn, Global.큕.퀭.gobjUserSettingsSqlConn)
+                        AddHandler mobjOrderScreenSQL.GetDatabaseConnection, AddressOf Me.GetLocalDbReference
+                        mobjOrderScreenSQL.NameLocationMap = 퀡퀱 'Note: At the time of initializing we need to sent NameLocationMap for both the cases. If Security has same Location , then ImportBook for Security can by pass
                     End If
                 End If
                 If pblnClearOrderList = True Then
@@ -446,8 +446,8 @@ Partial Public Class frmListBankTransactions
                         If Global.큕.퀭.퀎퀍 OrElse Global.큕.퀭.퀎퀌 Then
 
                             lstrCurrentRecordZALRORO = GetWhereClauseForZALRORO(pstrOrdNum, pstrUsId, pstrExch, pstrToken)
-                            퀡퀖.ProcessHeaderData(lstrCurrentRecordZALRORO, pobjRecordHelper)
-                            lstrCurrentRecord = 퀡퀖.FullData
+                            mobjOrderScreenSQL.ProcessHeaderData(lstrCurrentRecordZALRORO, pobjRecordHelper)
+                            lstrCurrentRecord = mobjOrderScreenSQL.FullData
                         Else
                             lstrCurrentRecord = GetStructuredData(pobjRecordHelper, False)
 
@@ -457,8 +457,8 @@ Partial Public Class frmListBankTransactions
                         ' going on.
                         If lstrCurrentRecord Is Nothing OrElse lstrCurrentRecord.Trim.Length = 0 Then
                             If Global.큕.퀭.퀎퀍 OrElse Global.큕.퀭.퀎퀌 Then
-                                퀡퀖.ProcessHeaderData(lstrCurrentRecordZALRORO, pobjRecordHelper)
-                                lstrCurrentRecord = 퀡퀖.FullData
+                                mobjOrderScreenSQL.ProcessHeaderData(lstrCurrentRecordZALRORO, pobjRecordHelper)
+                                lstrCurrentRecord = mobjOrderScreenSQL.FullData
                             Else
                                 lstrCurrentRecord = GetStructuredData(pobjRecordHelper, False)
                             End If
@@ -515,10 +515,10 @@ Partial Public Class frmListBankTransactions
 
                 End If
                 If Global.큕.퀭.퀎퀍 OrElse Global.큕.퀭.퀎퀌 Then
-                    If 퀡큋 Is Nothing Then
-                        퀡큋 = New LocalDb.ScreenSQL(Global.큕.퀭.gobjSessionLoginDetails.UserId, Constants.ScreenConstants.SCREEN_LIST_TRADES, Global.큕.퀭.gobjScreensSqlConn, Global.큕.퀭.gobjUserSettingsSqlConn)
-                        AddHandler 퀡큋.GetDatabaseConnection, AddressOf OpenDefaultSettingsTable
-                        퀡큋.NameLocationMap = 퀡퀄 'Note: At the time of initializing we need to sent NameLocationMap for both the cases. If Security has same Location , then ImportBook for Security can by pass
+                    If mobjTradeScreenSQL Is Nothing Then
+                        mobjTradeScreenSQL = New LocalDb.ScreenSQL(Global.큕.퀭.gobjSessionLoginDetails.UserId, Constants.ScreenConstants.SCREEN_LIST_TRADES, Global.큕.퀭.gobjScreensSqlConn, Global.큕.퀭.gobjUserSettingsSqlConn)
+                        AddHandler mobjTradeScreenSQL.GetDatabaseConnection, AddressOf OpenDefaultSettingsTable
+                        mobjTradeScreenSQL.NameLocationMap = 퀡퀄 'Note: At the time of initializing we need to sent NameLocationMap for both the cases. If Security has same Location , then ImportBook for Security can by pass
                     End If
                 End If
                 If pblnClearOrderList = True Then
@@ -532,9 +532,9 @@ Partial Public Class frmListBankTransactions
                     If Global.큕.퀭.퀎퀍 OrElse Global.큕.퀭.퀎퀌 Then
 
                         lstrCurrentRecordZALRORO = Me.GetWhereClauseForTrades(pstrTrdNum, pstrUsId, pstrExch, pstrToken, pstrOrdNum)
-                        퀡큋.ProcessHeaderData(lstrCurrentRecordZALRORO, pobjRecordHelper)
+                        mobjTradeScreenSQL.ProcessHeaderData(lstrCurrentRecordZALRORO, pobjRecordHelper)
                         lstrCurrentRecord = a.fn.퀈
-                        lstrCurrentRecord = 퀡큋.FullData
+                        lstrCurrentRecord = mobjTradeScreenSQL.FullData
                     Else
                         lstrCurrentRecord = GetStructuredData(pobjRecordHelper, True)
                     End If

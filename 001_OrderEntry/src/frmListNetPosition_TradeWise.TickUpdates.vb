@@ -39,7 +39,7 @@ Partial Public Class frmListNetPosition_TradeWise
     Private 퀤퀛 As Short
     Private 퀤퀗 As Short
     Private 퀤큂 As Short
-    Private 퀤퀧 As Short
+    Private mintMTMColumnIndex As Short
     Private 퀤큖 As Short
     Private 퀤퀁 As Short
     Private 퀤큢 As Short
@@ -68,7 +68,7 @@ Partial Public Class frmListNetPosition_TradeWise
 
     ''' <summary>
     ''' Writes a tick into one row: the price goes to column 퀤큂, and two profit or loss amounts go
-    ''' to columns 퀤큖 and 퀤퀧. A non-numeric price leaves the row untouched. isNewRecord switches
+    ''' to columns 퀤큖 and mintMTMColumnIndex. A non-numeric price leaves the row untouched. isNewRecord switches
     ''' both the read and the writes to the ...New variants, so they must stay paired.
     ''' </summary>
     Private Sub ApplyTickToRow(price As String, rowIndex As Integer, lotSize As String, marketType As String, tokenKey As String, multiplier As Double, Optional isNewRecord As Boolean = False)
@@ -190,11 +190,11 @@ Partial Public Class frmListNetPosition_TradeWise
                                 listView.SetModifiedValueToRecordNew(FormatNumber(firstValue, 2, TriState.True, , TriState.False), rowIndex, 퀤큖, False, True)
                             End If
                         End If
-                        If 퀤퀧 >= 0 Then
+                        If mintMTMColumnIndex >= 0 Then
                             If USE_DETACHED_LIST Then
-                                listView.SetModifiedValueToRecordNew(FormatNumber(secondValue, 2, TriState.True, , TriState.True), rowIndex, 퀤퀧, False, True)
+                                listView.SetModifiedValueToRecordNew(FormatNumber(secondValue, 2, TriState.True, , TriState.True), rowIndex, mintMTMColumnIndex, False, True)
                             Else
-                                listView.SetModifiedValueToRecordNew(FormatNumber(secondValue, 2, TriState.True, , TriState.False), rowIndex, 퀤퀧, False, True)
+                                listView.SetModifiedValueToRecordNew(FormatNumber(secondValue, 2, TriState.True, , TriState.False), rowIndex, mintMTMColumnIndex, False, True)
                             End If
                         End If
                     Else
@@ -205,11 +205,11 @@ Partial Public Class frmListNetPosition_TradeWise
                                 listView.SetModifiedValueToRecord(FormatNumber(firstValue, 2, TriState.True, , TriState.False), rowIndex, 퀤큖, False, True)
                             End If
                         End If
-                        If 퀤퀧 >= 0 Then
+                        If mintMTMColumnIndex >= 0 Then
                             If USE_DETACHED_LIST Then
-                                listView.SetModifiedValueToRecord(FormatNumber(secondValue, 2, TriState.True, , TriState.True), rowIndex, 퀤퀧, False, True)
+                                listView.SetModifiedValueToRecord(FormatNumber(secondValue, 2, TriState.True, , TriState.True), rowIndex, mintMTMColumnIndex, False, True)
                             Else
-                                listView.SetModifiedValueToRecord(FormatNumber(secondValue, 2, TriState.True, , TriState.False), rowIndex, 퀤퀧, False, True)
+                                listView.SetModifiedValueToRecord(FormatNumber(secondValue, 2, TriState.True, , TriState.False), rowIndex, mintMTMColumnIndex, False, True)
                             End If
                         End If
                     End If
@@ -222,11 +222,11 @@ Partial Public Class frmListNetPosition_TradeWise
                                 listView.SetModifiedValueToRecordNew(FormatNumber(firstValue, 2, TriState.True, , TriState.False), rowIndex, 퀤큖, False, True)
                             End If
                         End If
-                        If 퀤퀧 >= 0 Then
+                        If mintMTMColumnIndex >= 0 Then
                             If USE_DETACHED_LIST Then
-                                listView.SetModifiedValueToRecordNew(FormatNumber(secondValue, 2, TriState.True, , TriState.True), rowIndex, 퀤퀧, False, True)
+                                listView.SetModifiedValueToRecordNew(FormatNumber(secondValue, 2, TriState.True, , TriState.True), rowIndex, mintMTMColumnIndex, False, True)
                             Else
-                                listView.SetModifiedValueToRecordNew(FormatNumber(secondValue, 2, TriState.True, , TriState.False), rowIndex, 퀤퀧, False, True)
+                                listView.SetModifiedValueToRecordNew(FormatNumber(secondValue, 2, TriState.True, , TriState.False), rowIndex, mintMTMColumnIndex, False, True)
                             End If
                         End If
                     Else
@@ -237,11 +237,11 @@ Partial Public Class frmListNetPosition_TradeWise
                                 listView.SetModifiedValueToRecord(FormatNumber(firstValue, 2, TriState.True, , TriState.False), rowIndex, 퀤큖, False, True)
                             End If
                         End If
-                        If 퀤퀧 >= 0 Then
+                        If mintMTMColumnIndex >= 0 Then
                             If USE_DETACHED_LIST Then
-                                listView.SetModifiedValueToRecord(FormatNumber(secondValue, 2, TriState.True, , TriState.True), rowIndex, 퀤퀧, False, True)
+                                listView.SetModifiedValueToRecord(FormatNumber(secondValue, 2, TriState.True, , TriState.True), rowIndex, mintMTMColumnIndex, False, True)
                             Else
-                                listView.SetModifiedValueToRecord(FormatNumber(secondValue, 2, TriState.True, , TriState.False), rowIndex, 퀤퀧, False, True)
+                                listView.SetModifiedValueToRecord(FormatNumber(secondValue, 2, TriState.True, , TriState.False), rowIndex, mintMTMColumnIndex, False, True)
                             End If
                         End If
                     End If
@@ -297,7 +297,7 @@ Partial Public Class frmListNetPosition_TradeWise
             퀤퀛 = listIndexGetter.GetColumnIndex(a.fn.큱큏())
             퀤퀗 = listIndexGetter.GetColumnIndex(a.fn.퀖큹())
             퀤큂 = listIndexGetter.GetColumnIndex(a.fn.큱큚())
-            퀤퀧 = listIndexGetter.GetColumnIndex(a.fn.퀻퀭())
+            mintMTMColumnIndex = listIndexGetter.GetColumnIndex(a.fn.퀻퀭())
             퀤큖 = listIndexGetter.GetColumnIndex(a.fn.큱퀮())
             퀤퀁 = listIndexGetter.GetColumnIndex(a.fn.퀢())
             퀤큢 = listIndexGetter.GetColumnIndex(a.fn.큱퀼())

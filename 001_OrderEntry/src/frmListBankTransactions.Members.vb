@@ -177,7 +177,7 @@ Partial Public Class frmListBankTransactions
             End Property
             Public Shared ReadOnly Property tblOrderBook As List(Of String)
                 Get
-                    Return Global.큕.퀭.퀚큑
+                    Return Global.큕.퀭.gobjOrderRemarks
                 End Get
             End Property
             Public Shared ReadOnly Property MsgBoxTitle As String

@@ -165,7 +165,7 @@ Partial Public Class frmListBankTransactions
             Next
 
             If Global.큕.퀭.gobjSessionLoginDetails.UserType = Constants.UserBean.USER_TYPE_ADMINISTRATOR OrElse _
-               (Global.큕.퀭.퀔큈.Trim.ToUpper() = a.fn.퀘쿻() AndAlso Global.큕.퀭.gobjSessionLoginDetails.UserLoginId = (Global.큕.퀭.퀔큈 + Global.큕.퀭.퀔큘)) OrElse _
+               (Global.큕.퀭.gstrAdminLoginPrefix.Trim.ToUpper() = a.fn.퀘쿻() AndAlso Global.큕.퀭.gobjSessionLoginDetails.UserLoginId = (Global.큕.퀭.gstrAdminLoginPrefix + Global.큕.퀭.gstrAdminLoginName)) OrElse _
                (Global.큕.퀭.gobjSessionLoginDetails.UserType = Constants.UserBean.USER_TYPE_NORMAL AndAlso Global.큕.퀭.gobjSessionLoginDetails.HasSubUsers AndAlso Global.큕.퀭.gobjSessionLoginDetails.UserBackOfficeId.Trim.ToUpper() = a.fn.퀫큺()) Then
                 ' For these users, the array that ListPayments reads is replaced by these four
                 ' code and text pairs.
@@ -342,9 +342,9 @@ Partial Public Class frmListBankTransactions
                             Else
                                 FillInSearchParams(pstrOrdNum, pstrUsId, pstrExch, pstrToken, a.fn.퀈())
                             End If
-                            ' When 퀿퀚 is set, the cache lookup is tried first. The server request
+                            ' When gblnUseRequestCache is set, the cache lookup is tried first. The server request
                             ' is sent only if 큕 returns False for it.
-                            If Global.큕.퀭.퀿퀚 Then
+                            If Global.큕.퀭.gblnUseRequestCache Then
                                 Dim lobjOCI As Global.큕.퀭.ep = BuildCacheInfo()
                                 If Not Global.큕.퀭.큕(lobjOCI) Then
                                     SendRequest(Constants.BankTrans.URL_LIST_BANK_TRANSACTIONS, 퀡퀛, 퀡퀗, False, a.fn.퀈(), pstrOrdNum)
@@ -502,7 +502,7 @@ Partial Public Class frmListBankTransactions
 
                             SetLabelsWithoutValues()
 
-                            Me.lvBankTrans.SetMessageForOrderBook(lstrCurrentRecord, Global.큕.퀭.퀚큑, 퀡큥)
+                            Me.lvBankTrans.SetMessageForOrderBook(lstrCurrentRecord, Global.큕.퀭.gobjOrderRemarks, 퀡큥)
                             ' Column indexes are re-read after the new book is set, so they refer
                             ' to the columns it carries.
                             SetColumnIndexes()

@@ -6,7 +6,7 @@ Partial Public Class frmListRiskPreferences
     ''' <summary>Whether the user screens show the profile of a user (the session's flag of the profile screen).</summary>
     Friend Shared ReadOnly Property gblnUseProfiles As Boolean
         Get
-            Return 큕.퀭.퀚퀛
+            Return 큕.퀭.gblnShowUserProfiles
         End Get
     End Property
 

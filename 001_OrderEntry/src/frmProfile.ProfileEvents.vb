@@ -26,19 +26,19 @@ Partial Public Class frmProfile
     Private Sub SetupChildControls()
         Me.ctlListTradingRights.GetParentForm = Me
         Me.ctlListTradingRights.IsMdiChild = True
-        Me.ctlListTradingRights.ProfileVisible = Global.큕.퀭.퀚퀛
+        Me.ctlListTradingRights.ProfileVisible = Global.큕.퀭.gblnShowUserProfiles
 
         Me.ctlListContractMargin.GetParentForm = Me
         Me.ctlListContractMargin.IsMdiChild = True
-        Me.ctlListContractMargin.ProfileVisible = Global.큕.퀭.퀚퀛
+        Me.ctlListContractMargin.ProfileVisible = Global.큕.퀭.gblnShowUserProfiles
 
         Me.ctlListRightLimits.GetParentForm = Me
         Me.ctlListRightLimits.IsMdiChild = True
-        Me.ctlListRightLimits.ProfileVisible = Global.큕.퀭.퀚퀛
+        Me.ctlListRightLimits.ProfileVisible = Global.큕.퀭.gblnShowUserProfiles
 
         Me.ctlListMarkToMarket.GetParentForm = Me
         Me.ctlListMarkToMarket.IsMdiChild = True
-        Me.ctlListMarkToMarket.ProfileVisible = Global.큕.퀭.퀚퀛
+        Me.ctlListMarkToMarket.ProfileVisible = Global.큕.퀭.gblnShowUserProfiles
 
         Me.ctlUserConfigurationDetails.GetParentForm = Me
         ' Only ctlUserConfigurationDetails also gets the server call and business layer. The others get parent, MDI flag and
@@ -46,7 +46,7 @@ Partial Public Class frmProfile
         Me.ctlUserConfigurationDetails.GetDataFromServer = Global.큕.퀭.gobjDataForStocks
         Me.ctlUserConfigurationDetails.BusinessLayer = Global.큕.퀭.gobjSessionBusinessLogic
         Me.ctlUserConfigurationDetails.IsMdiChild = True
-        Me.ctlUserConfigurationDetails.ProfileVisible = Global.큕.퀭.퀚퀛
+        Me.ctlUserConfigurationDetails.ProfileVisible = Global.큕.퀭.gblnShowUserProfiles
     End Sub
 
     Private Sub frmProfile_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load

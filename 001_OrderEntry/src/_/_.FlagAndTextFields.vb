@@ -7,14 +7,14 @@ Namespace 큕
 Partial Friend Module 퀭
 
     ''' <summary>Whether the user screens show the profile of a user.</summary>
-    Public 퀚퀛 As Boolean
+    Public gblnShowUserProfiles As Boolean
     ''' <summary>Whether a list's request is looked up in the request cache before it is sent.</summary>
-    Public 퀿퀚 As Boolean
+    Public gblnUseRequestCache As Boolean
     ''' <summary>The login prefix and name of the session's administrator, compared with the login id.</summary>
-    Public 퀔큈 As String = String.Empty
-    Public 퀔큘 As String = String.Empty
+    Public gstrAdminLoginPrefix As String = String.Empty
+    Public gstrAdminLoginName As String = String.Empty
     ''' <summary>The remarks of the orders that the order book's messages carry.</summary>
-    Public 퀚큑 As New List(Of String)
+    Public gobjOrderRemarks As New List(Of String)
 
 End Module
 End Namespace

@@ -220,7 +220,7 @@ Partial Module 퀭
             gstrInteractiveIPSetting = a.fn.퀈()
             gstrBroadcastModeSetting = a.fn.퀈()
             gblnBroadCastOverHTTPSetting = False
-            ReadMaster.ReadPorts(쿾퀥)
+            ReadMaster.ReadPorts(gstrConnectionProfile)
             gstrConnectionModeSetting = ReadMaster.ConnectionMode
             gstrBroadcastReceiveIPSetting = ReadMaster.BroadcastReceiveIP
             gstrBroadcastServerIPSetting = ReadMaster.BroadcastServerIP
@@ -268,7 +268,7 @@ Partial Module 퀭
     Public Sub 큞()
         Dim CS As New ConnSettings
         Try
-            CS.ReadSettings(쿾퀥)
+            CS.ReadSettings(gstrConnectionProfile)
             gobjSessionConnParameters = Utilities.UtilitiesHelper.UtilityConnParameters.GetInstance
             gobjSessionConnParameters.SERVER = CS.Server
 

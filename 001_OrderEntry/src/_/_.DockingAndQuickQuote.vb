@@ -138,7 +138,7 @@ Partial Module 퀭
                         My.Forms.frmMDI.ElementHost1.Height = 77 + (23 * legCount)
                     End If
 
-                    퀚큷 = True
+                    gblnScripAddBarHeightSet = True
                     ' Top is the panel height minus the bar height, so the bar ends flush with the
                     ' panel's bottom edge. With two legs on a wide screen, 80 + 46 = 126 and 126 -
                     ' 46 gives Top 80. A single leg gives 103 - 23 = 80 as well. Narrow screens
@@ -149,14 +149,14 @@ Partial Module 퀭
                     CType(gobjScripAddForm, frmScripAdd).Size = New Size(Screen.PrimaryScreen.Bounds.Width, 23 * legCount)
                     CType(gobjScripAddForm, frmScripAdd).큕.Size = New Size(1600, 23 * legCount)
                 Else
-                    ' While 퀚큷 is True, single-leg calls leave the panel height as it is.
-                    If Not 퀚큷 Then
+                    ' While gblnScripAddBarHeightSet is True, single-leg calls leave the panel height as it is.
+                    If Not gblnScripAddBarHeightSet Then
                         If My.Forms.frmMDI.Width >= 1600 Then
                             My.Forms.frmMDI.ElementHost1.Height = 103
                         Else
                             My.Forms.frmMDI.ElementHost1.Height = 100
                         End If
-                        퀚큷 = True
+                        gblnScripAddBarHeightSet = True
                     End If
                     CType(gobjScripAddForm, frmScripAdd).Top = My.Forms.frmMDI.ElementHost1.Height - 23
                     CType(gobjScripAddForm, frmScripAdd).MinimumSize = New Size(1600, 23)
@@ -170,12 +170,12 @@ Partial Module 퀭
                 CType(gobjScripAddForm, frmScripAdd).Visible = True
                 CType(gobjScripAddForm, frmScripAdd).BringToFront()
                 CType(gobjScripAddForm, frmScripAdd).mintNumberOfLegs = legCount
-                퀚큞 = legCount
+                gintScripAddLegCount = legCount
                 CType(gobjScripAddForm, frmScripAdd).AddScript(script)
                 CType(gobjScripAddForm, frmScripAdd).Activate()
-                If Not 퀚큷 Then
+                If Not gblnScripAddBarHeightSet Then
                     My.Forms.frmMDI.ElementHost1.Height = My.Forms.frmMDI.ElementHost1.Height + 23
-                    퀚큷 = True
+                    gblnScripAddBarHeightSet = True
                 End If
                 If Not gblnShowAddScripControlSetting Then
                 End If
@@ -216,16 +216,16 @@ Partial Module 퀭
                         ' Here the base is 77 whatever the screen width. For example, three legs
                         ' give 77 + 69 = 146 and Top 77.
                         My.Forms.frmMDI.ElementHost1.Height = 77 + (23 * legCount)
-                        퀚큷 = True
+                        gblnScripAddBarHeightSet = True
                         CType(gobjScripAddNewForm, frmScripAddNew).Top = My.Forms.frmMDI.ElementHost1.Height - (23 * legCount)
                         CType(gobjScripAddNewForm, frmScripAddNew).MinimumSize = New Size(1600, 23 * legCount)
                         CType(gobjScripAddNewForm, frmScripAddNew).MaximumSize = New Size(Screen.PrimaryScreen.Bounds.Width, 23 * legCount)
                         CType(gobjScripAddNewForm, frmScripAddNew).Size = New Size(Screen.PrimaryScreen.Bounds.Width, 23 * legCount)
                         CType(gobjScripAddNewForm, frmScripAddNew).퀫.Size = New Size(1600, 23 * legCount)
                     Else
-                        If Not 퀚큷 Then
+                        If Not gblnScripAddBarHeightSet Then
                             My.Forms.frmMDI.ElementHost1.Height = 100
-                            퀚큷 = True
+                            gblnScripAddBarHeightSet = True
                         End If
                         My.Forms.frmMDI.ElementHost1.Height = 100
                         CType(gobjScripAddNewForm, frmScripAddNew).Top = My.Forms.frmMDI.ElementHost1.Height - 23
@@ -238,12 +238,12 @@ Partial Module 퀭
                     CType(gobjScripAddNewForm, frmScripAddNew).Visible = True
                     CType(gobjScripAddNewForm, frmScripAddNew).BringToFront()
                     CType(gobjScripAddNewForm, frmScripAddNew).mintNumberOfLegs = legCount
-                    퀚큞 = legCount
+                    gintScripAddLegCount = legCount
                     CType(gobjScripAddNewForm, frmScripAddNew).AddScript(script)
                     CType(gobjScripAddNewForm, frmScripAddNew).Activate()
-                    If Not 퀚큷 Then
+                    If Not gblnScripAddBarHeightSet Then
                         My.Forms.frmMDI.ElementHost1.Height = My.Forms.frmMDI.ElementHost1.Height + 23
-                        퀚큷 = True
+                        gblnScripAddBarHeightSet = True
                     End If
                     If Not gblnShowAddScripControlSetting Then
                     End If
@@ -351,8 +351,8 @@ Partial Module 퀭
                 content.Docked = True
 
                 dockManager.Contents.Add(content)
-                퀚큢 = dockManager.AddContentWithState(content, CType(state, Crownwood.Magic.Docking.State))
-                dockManager.AddContentToWindowContent(content, 퀚큢)
+                gobjDockedWindowContent = dockManager.AddContentWithState(content, CType(state, Crownwood.Magic.Docking.State))
+                dockManager.AddContentToWindowContent(content, gobjDockedWindowContent)
                 ' This docks the manager's first content, which is the one just added only when
                 ' the manager held no content before.
                 dockManager.Contents(0).Docked = True
@@ -367,7 +367,7 @@ Partial Module 퀭
                 ' attaches them again.
                 AddHandler dockManager.ContextMenu, AddressOf OnDockingContextMenu
                 AddHandler dockManager.ContentHiding, AddressOf OnContentHiding
-                퀚큢 = Nothing
+                gobjDockedWindowContent = Nothing
 
                 content = Nothing
             End If
@@ -393,8 +393,8 @@ Partial Module 퀭
                 content.FloatingSize = New System.Drawing.Size(245, 450)
                 content.Docked = True
                 dockManager.Contents.Add(content)
-                퀚큢 = dockManager.AddContentWithState(content, CType(state, Crownwood.Magic.Docking.State))
-                dockManager.AddContentToWindowContent(content, 퀚큢)
+                gobjDockedWindowContent = dockManager.AddContentWithState(content, CType(state, Crownwood.Magic.Docking.State))
+                dockManager.AddContentToWindowContent(content, gobjDockedWindowContent)
                 dockManager.Contents(0).Docked = True
                 dockManager.BackColor = (System.Drawing.Color.FromArgb(gintThemeMajorGrade1R, gintThemeMajorGrade1G, gintThemeMajorGrade1B))
                 dockManager.ActiveTextColor = (System.Drawing.Color.FromArgb(gintThemeFontR, gintThemeFontG, gintThemeFontB))
@@ -403,7 +403,7 @@ Partial Module 퀭
                 dockManager.InnerControl.ForeColor = (Color.FromArgb(gintThemeFontR, gintThemeFontG, gintThemeFontB))
                 AddHandler dockManager.ContextMenu, AddressOf OnDockingContextMenu
                 AddHandler dockManager.ContentHiding, AddressOf OnContentHiding
-                퀚큢 = Nothing
+                gobjDockedWindowContent = Nothing
                 content = Nothing
             End If
         Catch ex As Exception

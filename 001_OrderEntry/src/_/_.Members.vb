@@ -11,7 +11,7 @@ Partial Friend Module 퀭
 
 #Region "Connection settings of the session"
     Public gobjSessionConnParameters As Utilities.UtilitiesHelper.UtilityConnParameters
-    Public 쿾퀥 As String = "LAN"
+    Public gstrConnectionProfile As String = "LAN"
     Public gblnVSATUserSetting As Boolean
     Public gstrFtpServerSetting As String
     Public gstrFtpUserNameSetting As String
@@ -75,11 +75,11 @@ Partial Friend Module 퀭
     Public 퀶 As Long = 2
     Public gblnFitToColumnSettingsRead As Boolean
     Public gblnFitToColumnAllSettingsRead As Boolean
-    Public 퀚큷 As Boolean
+    Public gblnScripAddBarHeightSet As Boolean
     Public 퀚퀙 As Boolean
     Public 쿾퀨 As Boolean
     Public 퀚클 As String
-    Public 퀚큞 As Integer
+    Public gintScripAddLegCount As Integer
     ''' <summary>The order entry control that takes the focus when an order window opens.</summary>
     Public Enum 퀯퀀
         oqty
@@ -92,7 +92,7 @@ Partial Friend Module 퀭
     Public gobjIndicesForm As frmIndices
     Public gobjSessionUserAlerts As UserAlertsController
     Public gobjSessionUserAlertHits As ObjectModel.ObservableCollection(Of UserAlertHitNotification)
-    Public 퀚큢 As Crownwood.Magic.Docking.WindowContent
+    Public gobjDockedWindowContent As Crownwood.Magic.Docking.WindowContent
     ''' <summary>The state of one ticker strip: whether it is shown.</summary>
     Public Structure TickerState
         Public 퀖큅 As Boolean

@@ -83,11 +83,11 @@ Partial Public Class frmMultiLegMW
     ''' unless a SynchronizingObject is assigned, so handlers touching controls must marshal to the
     ''' UI thread.
     ''' </summary>
-    Private Shared mtmrPriceUpdate As New System.Timers.Timer(Global.큕.퀭.퀿큛)
+    Private Shared mtmrPriceUpdate As New System.Timers.Timer(Global.큕.퀭.gdblPriceUpdateInterval)
     ''' <summary>
     ''' Same sharing and threading rules as the price update timer above.
     ''' </summary>
-    Private Shared mtmrRefresh As New System.Timers.Timer(Global.큕.퀭.퀿퀜)
+    Private Shared mtmrRefresh As New System.Timers.Timer(Global.큕.퀭.gdblRefreshInterval)
     ''' <summary>
     ''' Shared across all instances, so it stays false for later windows once any window clears it.
     ''' </summary>

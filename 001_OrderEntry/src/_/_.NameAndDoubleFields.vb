@@ -10,7 +10,7 @@ Namespace 큕
         ''' The intervals, in milliseconds, of the multi-leg market watch's price update and refresh
         ''' timers: the program's refresh interval (RefreshInterval, 1000 by default).
         ''' </summary>
-        Friend 퀿큛 As Double = 1000
-        Friend 퀿퀜 As Double = 1000
+        Friend gdblPriceUpdateInterval As Double = 1000
+        Friend gdblRefreshInterval As Double = 1000
     End Module
 End Namespace

@@ -385,7 +385,7 @@ Partial Module 퀭
         End If
         Return bfound
     End Function
-    Public Sub 퀍()
+    Public Sub ReloadMultiLegMWColors()
         Try
             Dim myMultiLegMW As frmMultiLegMW
             Dim i As Integer
@@ -466,9 +466,9 @@ Partial Module 퀭
     End Sub
 
 
-    Public Function 퀦() As Boolean
+    Public Function StartLoggingAndCheckSingleInstance() As Boolean
         Try
-            큎()
+            StartTraceLogger()
 
             Dim eThreadExceptionEventHandler As New Threading.ThreadExceptionEventHandler(AddressOf 큕)
 
@@ -498,7 +498,7 @@ Partial Module 퀭
         Return True
     End Function
 
-    Private Sub 큎()
+    Private Sub StartTraceLogger()
         Dim eLogProcessor As LogProcessor = LogProcessor.GetInstance
         eLogProcessor.CurrentLogger = TraceLogger.GetInstance
         ' The file name has to be set before StartLogger.

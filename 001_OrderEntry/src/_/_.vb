@@ -652,7 +652,7 @@ Partial Friend Module 퀭
     ''' <summary>
     ''' Does nothing before the main form is set. Focus errors are ignored.
     ''' </summary>
-    Public Sub 퀌()
+    Public Sub FocusActiveWindow()
         Try
             If gobjMDIWindow IsNot Nothing Then
                 If gobjMDIWindow.ActiveMdiChild IsNot Nothing AndAlso gobjMDIWindow.ActiveMdiChild.Visible AndAlso gobjMDIWindow.ActiveMdiChild.Handle <> IntPtr.Zero Then

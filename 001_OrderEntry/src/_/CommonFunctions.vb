@@ -46,7 +46,7 @@ Namespace 큕
         ''' then saves the file in place. Any failure is swallowed and nothing is saved, so the file
         ''' is either fully updated or left unchanged.
         ''' </summary>
-        Public Sub 큀()
+        Public Sub WriteMachineAddressToSettings()
             ' These defaults never reach the file: if the address lookup throws, the save is
             ' skipped.
             Dim br_PriIP As String = AppConstants.NOTAPPLICABLE
@@ -104,15 +104,15 @@ Namespace 큕
         ''' <summary>
         ''' Restart: kill every running instance, rewrite the addresses, then launch a new hidden
         ''' instance. The config is written before the launch, so the file is in place when the
-        ''' process starts. 큀 swallows its own errors, so the launch still happens when the write
+        ''' process starts. WriteMachineAddressToSettings swallows its own errors, so the launch still happens when the write
         ''' failed.
         ''' </summary>
-        Public Sub 퀑()
+        Public Sub RestartRealTimeApp()
             Try
                 If gblnMulticastSetting Then
                     Try
-                        큑()
-                        큀()
+                        KillRealTimeProcesses()
+                        WriteMachineAddressToSettings()
                         ' Application.StartupPath has no trailing backslash, so the separator has
                         ' to come from EXEREALTIMEAPP.
                         Dim proc As ProcessStartInfo = New ProcessStartInfo(Application.StartupPath + AppConstants.EXEREALTIMEAPP)
@@ -135,11 +135,11 @@ Namespace 큕
         ''' Start only if missing. The address rewrite runs every time, even when an instance is
         ''' already running. That instance is not restarted, so it keeps whatever it had loaded.
         ''' </summary>
-        Public Sub 큷()
+        Public Sub StartRealTimeAppIfMissing()
             Try
                 If gblnMulticastSetting Then
                     Try
-                        큀()
+                        WriteMachineAddressToSettings()
                         ' GetProcessesByName expects the name without the ".exe" extension. It
                         ' also matches instances started by other users in the same session, if
                         ' access allows.
@@ -166,7 +166,7 @@ Namespace 큕
         ''' Kills every process named REALTIMEPROCESS. A failure on one is logged and the loop goes
         ''' on to the rest.
         ''' </summary>
-        Public Sub 큑()
+        Public Sub KillRealTimeProcesses()
             Dim processes() As System.Diagnostics.Process = System.Diagnostics.Process.GetProcessesByName(AppConstants.REALTIMEPROCESS)
             For Each proc As System.Diagnostics.Process In processes
                 Try

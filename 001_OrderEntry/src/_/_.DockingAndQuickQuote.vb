@@ -570,7 +570,7 @@ Partial Module 퀭
     End Function
 #End Region
 
-    Public Function 퀁() As String
+    Public Function GetExecutableFileName() As String
         Dim location As String
 
         location = System.Reflection.Assembly.GetExecutingAssembly.Location

@@ -16,8 +16,8 @@ Partial Friend Module 퀭
     Public 퀎퀌 As Boolean
     Public 퀎퀍 As Boolean
     Public gobjDataForStocks As DataForStocks.GetDataForStocks
-    Public 퀿퀗, 퀿큂, 퀿퀧, 퀿큖 As String()
-    Public 퀿퀁 As String()
+    Public gstrZalvitroEquitySymbols, gstrNseEquitySymbols, gstrZalvitroEquityCompanyNames, gstrNseEquityCompanyNames As String()
+    Public gstrZalvitroEGRSymbols As String()
 
     Public Declare Auto Function 큕 Lib "kernel32.dll" Alias "Beep" _
       (ByVal dwFreq As Integer, _
@@ -311,25 +311,25 @@ Partial Friend Module 퀭
     ''' </summary>
     Private Sub 큊()
         Try
-            퀿퀗 = gobjSessionScript.GetScriptSymbols(EX_ZALVITRO_VALUE, MKT_EQUITY_VALUE, 퀈, 퀈, False)
-            퀿퀧 = gobjSessionScript.GetScriptCompanyName(EX_ZALVITRO_VALUE, MKT_EQUITY_VALUE, 퀈)
-            퀿큂 = gobjSessionScript.GetScriptSymbols(EX_NSE_VALUE, MKT_EQUITY_VALUE, 퀈, 퀈, False)
-            퀿큖 = gobjSessionScript.GetScriptCompanyName(EX_NSE_VALUE, MKT_EQUITY_VALUE, 퀈)
+            gstrZalvitroEquitySymbols = gobjSessionScript.GetScriptSymbols(EX_ZALVITRO_VALUE, MKT_EQUITY_VALUE, 퀈, 퀈, False)
+            gstrZalvitroEquityCompanyNames = gobjSessionScript.GetScriptCompanyName(EX_ZALVITRO_VALUE, MKT_EQUITY_VALUE, 퀈)
+            gstrNseEquitySymbols = gobjSessionScript.GetScriptSymbols(EX_NSE_VALUE, MKT_EQUITY_VALUE, 퀈, 퀈, False)
+            gstrNseEquityCompanyNames = gobjSessionScript.GetScriptCompanyName(EX_NSE_VALUE, MKT_EQUITY_VALUE, 퀈)
 
             '117796 - When running the BUY/SELL control , 
             'all companies column does not contain any data instead of random entry its blank.
 
             'Intialize the control with the company symbols which can be found in EMS_SCRIPT NAME table
-            OrderEntry.BuySellCashControl.SymbolEquityZalvitro = 퀿퀗
-            OrderEntry.BuySellCashControl.SymbolEquityNse = 퀿큂
+            OrderEntry.BuySellCashControl.SymbolEquityZalvitro = gstrZalvitroEquitySymbols
+            OrderEntry.BuySellCashControl.SymbolEquityNse = gstrNseEquitySymbols
 
 
-            Search.frmSearchContracts.ZALVITRO_EQ_Symbols = 퀿퀗
-            Search.frmSearchContracts.NSE_EQ_Symbols = 퀿큂
-            Search.frmSearchContracts.ZALVITRO_EQ_CompanyNames = 퀿퀧
-            Search.frmSearchContracts.NSE_EQ_CompanyNames = 퀿큖
+            Search.frmSearchContracts.ZALVITRO_EQ_Symbols = gstrZalvitroEquitySymbols
+            Search.frmSearchContracts.NSE_EQ_Symbols = gstrNseEquitySymbols
+            Search.frmSearchContracts.ZALVITRO_EQ_CompanyNames = gstrZalvitroEquityCompanyNames
+            Search.frmSearchContracts.NSE_EQ_CompanyNames = gstrNseEquityCompanyNames
 
-            퀿퀁 = gobjSessionScript.GetScriptSymbols(EX_ZALVITRO_VALUE, MKT_EGR_VALUE, 퀈, 퀈, False)
+            gstrZalvitroEGRSymbols = gobjSessionScript.GetScriptSymbols(EX_ZALVITRO_VALUE, MKT_EGR_VALUE, 퀈, 퀈, False)
 
         Catch e As Exception
             Logger.WriteLog(퀽퀈() & e.Message)

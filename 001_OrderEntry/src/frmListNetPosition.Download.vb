@@ -308,10 +308,10 @@ Partial Public Class frmListNetPosition
                 ' logged.
                 strKey = pstrKeyPart1 & a.fn.퀈퀾() & pstrKeyPart2 & a.fn.퀈퀾() & pstrKeyPart3
 
-                If Global.큕.퀭.퀚퀀.ContainsKey(strKey) = True Then
+                If Global.큕.퀭.gobjNetPositionCache.ContainsKey(strKey) = True Then
                     ''Get the Underlying's Hashtable
                     objScript = _
-                    CType(Global.큕.퀭.퀚퀀(strKey), System.Collections.Hashtable)
+                    CType(Global.큕.퀭.gobjNetPositionCache(strKey), System.Collections.Hashtable)
                     ' The count is the number of underlying entries for this key, not the number
                     ' of positions in their lists.
                     nTotalPositionsCount = objScript.Count()
@@ -479,12 +479,12 @@ Partial Public Class frmListNetPosition
             ''End
 
 
-            If Global.큕.퀭.퀚퀀.ContainsKey _
+            If Global.큕.퀭.gobjNetPositionCache.ContainsKey _
                     (szItemN) = False Then
                 ''updating the hashtable with the mstrMessageHeader.
-                Global.큕.퀭.퀚퀀.Add(szItemN, mstrMessageHeader)
+                Global.큕.퀭.gobjNetPositionCache.Add(szItemN, mstrMessageHeader)
             Else
-                Global.큕.퀭.퀚퀀(szItemN) = mstrMessageHeader
+                Global.큕.퀭.gobjNetPositionCache(szItemN) = mstrMessageHeader
             End If
             nPreviousLength = mstrMessageHeader.Length
 
@@ -555,7 +555,7 @@ Partial Public Class frmListNetPosition
                     ''Create inner dictionary based on the MarketId at index 1 in the market profile array
                     ''and add the Position to the inner dictionary 
 
-                    If szUnderlying.Trim() <> a.fn.퀈() AndAlso szNetPositionToken.Trim() <> a.fn.퀈() AndAlso Global.큕.퀭.퀚퀀.ContainsKey _
+                    If szUnderlying.Trim() <> a.fn.퀈() AndAlso szNetPositionToken.Trim() <> a.fn.퀈() AndAlso Global.큕.퀭.gobjNetPositionCache.ContainsKey _
                            (szNetPositionToken) = False Then
 
                         Dim positionHash As System.Collections.Hashtable = _
@@ -566,13 +566,13 @@ Partial Public Class frmListNetPosition
                         lstPositions.Add(strPositionData)
                         positionHash.Add(szUnderlying, lstPositions)
 
-                        Global.큕.퀭.퀚퀀.Add(szNetPositionToken, positionHash)
+                        Global.큕.퀭.gobjNetPositionCache.Add(szNetPositionToken, positionHash)
 
                     Else
                         '''However following code executed when data are not received for the first time for that underlying token number
 
                         Dim positionHash As System.Collections.Hashtable = _
-                        CType(Global.큕.퀭.퀚퀀(szNetPositionToken), Hashtable)
+                        CType(Global.큕.퀭.gobjNetPositionCache(szNetPositionToken), Hashtable)
 
                         Dim lstPositions As List(Of String)
 
@@ -736,9 +736,9 @@ Partial Public Class frmListNetPosition
 
             ' Without a stored header, strExistingUpdatedPositions keeps its default and positions
             ' are parsed without a header segment.
-            If Global.큕.퀭.퀚퀀.ContainsKey(큐큔) = True Then
+            If Global.큕.퀭.gobjNetPositionCache.ContainsKey(큐큔) = True Then
                 strExistingPositions = _
-                    CType(Global.큕.퀭.퀚퀀(큐큔), System.[String])
+                    CType(Global.큕.퀭.gobjNetPositionCache(큐큔), System.[String])
 
                 nSeperatorposn = strExistingPositions.IndexOf(a.fn.퀫퀕(), 0)
                 strExistingUpdatedPositions = _
@@ -980,7 +980,7 @@ Partial Public Class frmListNetPosition
             End If
             Logger.WriteLog(a.fn.큋큂() & pstrMessage)
 
-            If strUnderlying.Trim() <> a.fn.퀈() AndAlso strToken.Trim() <> a.fn.퀈() AndAlso Global.큕.퀭.퀚퀀.ContainsKey _
+            If strUnderlying.Trim() <> a.fn.퀈() AndAlso strToken.Trim() <> a.fn.퀈() AndAlso Global.큕.퀭.gobjNetPositionCache.ContainsKey _
                    (strToken) = False Then
 
                 Dim positionHash As System.Collections.Hashtable = _
@@ -993,10 +993,10 @@ Partial Public Class frmListNetPosition
 
                 positionHash.Add(strUnderlying, lstPositions)
 
-                Global.큕.퀭.퀚퀀.Add(strToken, positionHash)
+                Global.큕.퀭.gobjNetPositionCache.Add(strToken, positionHash)
             Else
                 Dim positionHash As System.Collections.Hashtable = _
-                CType(Global.큕.퀭.퀚퀀(strToken), Hashtable)
+                CType(Global.큕.퀭.gobjNetPositionCache(strToken), Hashtable)
 
                 Dim lstPositions As List(Of String)
 

@@ -81,7 +81,7 @@ Partial Module 퀭
             퀚퀡 = Nothing
             퀚큘 = Nothing
             퀚퀈 = Nothing
-            퀚퀀 = Nothing
+            gobjNetPositionCache = Nothing
         Catch ex As Exception
             Infrastructure.Logger.WriteLog(fn.큈퀘() & ex.Message)
         End Try

@@ -108,7 +108,7 @@ Partial Friend Module 퀭
     Public 퀚퀡 As Object
     Public 퀚큘 As Object
     Public 퀚퀈 As Object
-    Public 퀚퀀 As Object
+    Public gobjNetPositionCache As Object
 #End Region
 
 #Region "Request and message fields"

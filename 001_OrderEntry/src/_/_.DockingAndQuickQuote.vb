@@ -108,7 +108,7 @@ Partial Module 퀭
                 gobjScripAddForm.SendToBack()
                 gobjScripAddForm.Show()
                 gobjScripAddForm.Hide()
-                CType(gobjScripAddForm, frmScripAdd).큕.setCloseButton(gblnShowAddScripControlSetting)
+                gobjScripAddForm.큕.setCloseButton(gblnShowAddScripControlSetting)
             End If
             If Not gobjScripAddForm Is Nothing Then
                 If gobjScripAddForm.Owner Is Nothing Then
@@ -116,19 +116,19 @@ Partial Module 퀭
                 End If
                 ' A bar that is already visible with the same leg count only takes focus. On this
                 ' path the lists, market watch id and script passed in are not applied.
-                If CType(gobjScripAddForm, frmScripAdd).mintNumberOfLegs = legCount Then
-                    If CType(gobjScripAddForm, frmScripAdd).Visible Then
-                        CType(gobjScripAddForm, frmScripAdd).Focus()
+                If gobjScripAddForm.mintNumberOfLegs = legCount Then
+                    If gobjScripAddForm.Visible Then
+                        gobjScripAddForm.Focus()
                         Exit Sub
                     End If
                 End If
             End If
-            CType(gobjScripAddForm, frmScripAdd).setActiveMW = lobj
-            CType(gobjScripAddForm, frmScripAdd).setInitialInfo(legCount, firstList, secondList, thirdList, marketWatchId)
+            gobjScripAddForm.setActiveMW = lobj
+            gobjScripAddForm.setInitialInfo(legCount, firstList, secondList, thirdList, marketWatchId)
             ' Errors during layout are swallowed so that the ResumeLayout below always pairs with
             ' this SuspendLayout.
             Try
-                CType(gobjScripAddForm, frmScripAdd).SuspendLayout()
+                gobjScripAddForm.SuspendLayout()
                 If legCount > 1 Then
                     ' Each leg adds 23 pixels of bar height to a fixed base, and the base is 3
                     ' pixels larger when the width is at least 1600.
@@ -143,11 +143,11 @@ Partial Module 퀭
                     ' panel's bottom edge. With two legs on a wide screen, 80 + 46 = 126 and 126 -
                     ' 46 gives Top 80. A single leg gives 103 - 23 = 80 as well. Narrow screens
                     ' give 77 in both cases.
-                    CType(gobjScripAddForm, frmScripAdd).Top = My.Forms.frmMDI.ElementHost1.Height - (23 * legCount)
-                    CType(gobjScripAddForm, frmScripAdd).MinimumSize = New Size(1600, 23 * legCount)
-                    CType(gobjScripAddForm, frmScripAdd).MaximumSize = New Size(Screen.PrimaryScreen.Bounds.Width, 23 * legCount)
-                    CType(gobjScripAddForm, frmScripAdd).Size = New Size(Screen.PrimaryScreen.Bounds.Width, 23 * legCount)
-                    CType(gobjScripAddForm, frmScripAdd).큕.Size = New Size(1600, 23 * legCount)
+                    gobjScripAddForm.Top = My.Forms.frmMDI.ElementHost1.Height - (23 * legCount)
+                    gobjScripAddForm.MinimumSize = New Size(1600, 23 * legCount)
+                    gobjScripAddForm.MaximumSize = New Size(Screen.PrimaryScreen.Bounds.Width, 23 * legCount)
+                    gobjScripAddForm.Size = New Size(Screen.PrimaryScreen.Bounds.Width, 23 * legCount)
+                    gobjScripAddForm.큕.Size = New Size(1600, 23 * legCount)
                 Else
                     ' While gblnScripAddBarHeightSet is True, single-leg calls leave the panel height as it is.
                     If Not gblnScripAddBarHeightSet Then
@@ -158,21 +158,21 @@ Partial Module 퀭
                         End If
                         gblnScripAddBarHeightSet = True
                     End If
-                    CType(gobjScripAddForm, frmScripAdd).Top = My.Forms.frmMDI.ElementHost1.Height - 23
-                    CType(gobjScripAddForm, frmScripAdd).MinimumSize = New Size(1600, 23)
-                    CType(gobjScripAddForm, frmScripAdd).MaximumSize = New Size(Screen.PrimaryScreen.Bounds.Width, 23)
-                    CType(gobjScripAddForm, frmScripAdd).Size = New Size(Screen.PrimaryScreen.Bounds.Width, 23)
-                    CType(gobjScripAddForm, frmScripAdd).큕.Size = New Size(1600, 23)
+                    gobjScripAddForm.Top = My.Forms.frmMDI.ElementHost1.Height - 23
+                    gobjScripAddForm.MinimumSize = New Size(1600, 23)
+                    gobjScripAddForm.MaximumSize = New Size(Screen.PrimaryScreen.Bounds.Width, 23)
+                    gobjScripAddForm.Size = New Size(Screen.PrimaryScreen.Bounds.Width, 23)
+                    gobjScripAddForm.큕.Size = New Size(1600, 23)
                 End If
                 ' Opacity is a fraction from 0 to 1, and WinForms treats values above 1 as fully
                 ' opaque. This undoes the 0 set when the bar was created.
-                CType(gobjScripAddForm, frmScripAdd).Opacity = 100
-                CType(gobjScripAddForm, frmScripAdd).Visible = True
-                CType(gobjScripAddForm, frmScripAdd).BringToFront()
-                CType(gobjScripAddForm, frmScripAdd).mintNumberOfLegs = legCount
+                gobjScripAddForm.Opacity = 100
+                gobjScripAddForm.Visible = True
+                gobjScripAddForm.BringToFront()
+                gobjScripAddForm.mintNumberOfLegs = legCount
                 gintScripAddLegCount = legCount
-                CType(gobjScripAddForm, frmScripAdd).AddScript(script)
-                CType(gobjScripAddForm, frmScripAdd).Activate()
+                gobjScripAddForm.AddScript(script)
+                gobjScripAddForm.Activate()
                 If Not gblnScripAddBarHeightSet Then
                     My.Forms.frmMDI.ElementHost1.Height = My.Forms.frmMDI.ElementHost1.Height + 23
                     gblnScripAddBarHeightSet = True
@@ -182,7 +182,7 @@ Partial Module 퀭
             Catch ex As Exception
 
             End Try
-            CType(gobjScripAddForm, frmScripAdd).ResumeLayout()
+            gobjScripAddForm.ResumeLayout()
         Catch ex As Exception
         End Try
     End Sub
@@ -198,7 +198,7 @@ Partial Module 퀭
                     gobjScripAddNewForm.SendToBack()
                     gobjScripAddNewForm.Show()
                     gobjScripAddNewForm.Hide()
-                    CType(gobjScripAddNewForm, frmScripAddNew).큕.setCloseButton(gblnShowAddScripControlSetting)
+                    gobjScripAddNewForm.큕.setCloseButton(gblnShowAddScripControlSetting)
                 End If
                 If Not gobjScripAddNewForm Is Nothing Then
                     If gobjScripAddNewForm.Owner Is Nothing Then
@@ -208,39 +208,39 @@ Partial Module 퀭
 
                 ' Unlike the frmMultiLegMW_1 overload, there is no early exit for a bar that is
                 ' already visible, so every call reapplies the lists and the script.
-                CType(gobjScripAddNewForm, frmScripAddNew).setActiveMW = lobj
-                CType(gobjScripAddNewForm, frmScripAddNew).setInitialInfo(legCount, firstList, secondList, thirdList, marketWatchId)
+                gobjScripAddNewForm.setActiveMW = lobj
+                gobjScripAddNewForm.setInitialInfo(legCount, firstList, secondList, thirdList, marketWatchId)
                 Try
-                    CType(gobjScripAddNewForm, frmScripAddNew).SuspendLayout()
+                    gobjScripAddNewForm.SuspendLayout()
                     If legCount > 1 Then
                         ' Here the base is 77 whatever the screen width. For example, three legs
                         ' give 77 + 69 = 146 and Top 77.
                         My.Forms.frmMDI.ElementHost1.Height = 77 + (23 * legCount)
                         gblnScripAddBarHeightSet = True
-                        CType(gobjScripAddNewForm, frmScripAddNew).Top = My.Forms.frmMDI.ElementHost1.Height - (23 * legCount)
-                        CType(gobjScripAddNewForm, frmScripAddNew).MinimumSize = New Size(1600, 23 * legCount)
-                        CType(gobjScripAddNewForm, frmScripAddNew).MaximumSize = New Size(Screen.PrimaryScreen.Bounds.Width, 23 * legCount)
-                        CType(gobjScripAddNewForm, frmScripAddNew).Size = New Size(Screen.PrimaryScreen.Bounds.Width, 23 * legCount)
-                        CType(gobjScripAddNewForm, frmScripAddNew).퀫.Size = New Size(1600, 23 * legCount)
+                        gobjScripAddNewForm.Top = My.Forms.frmMDI.ElementHost1.Height - (23 * legCount)
+                        gobjScripAddNewForm.MinimumSize = New Size(1600, 23 * legCount)
+                        gobjScripAddNewForm.MaximumSize = New Size(Screen.PrimaryScreen.Bounds.Width, 23 * legCount)
+                        gobjScripAddNewForm.Size = New Size(Screen.PrimaryScreen.Bounds.Width, 23 * legCount)
+                        gobjScripAddNewForm.퀫.Size = New Size(1600, 23 * legCount)
                     Else
                         If Not gblnScripAddBarHeightSet Then
                             My.Forms.frmMDI.ElementHost1.Height = 100
                             gblnScripAddBarHeightSet = True
                         End If
                         My.Forms.frmMDI.ElementHost1.Height = 100
-                        CType(gobjScripAddNewForm, frmScripAddNew).Top = My.Forms.frmMDI.ElementHost1.Height - 23
-                        CType(gobjScripAddNewForm, frmScripAddNew).MinimumSize = New Size(1600, 23)
-                        CType(gobjScripAddNewForm, frmScripAddNew).MaximumSize = New Size(Screen.PrimaryScreen.Bounds.Width, 23)
-                        CType(gobjScripAddNewForm, frmScripAddNew).Size = New Size(Screen.PrimaryScreen.Bounds.Width, 23)
-                        CType(gobjScripAddNewForm, frmScripAddNew).큕.Size = New Size(1600, 23)
+                        gobjScripAddNewForm.Top = My.Forms.frmMDI.ElementHost1.Height - 23
+                        gobjScripAddNewForm.MinimumSize = New Size(1600, 23)
+                        gobjScripAddNewForm.MaximumSize = New Size(Screen.PrimaryScreen.Bounds.Width, 23)
+                        gobjScripAddNewForm.Size = New Size(Screen.PrimaryScreen.Bounds.Width, 23)
+                        gobjScripAddNewForm.큕.Size = New Size(1600, 23)
                     End If
-                    CType(gobjScripAddNewForm, frmScripAddNew).Opacity = 100
-                    CType(gobjScripAddNewForm, frmScripAddNew).Visible = True
-                    CType(gobjScripAddNewForm, frmScripAddNew).BringToFront()
-                    CType(gobjScripAddNewForm, frmScripAddNew).mintNumberOfLegs = legCount
+                    gobjScripAddNewForm.Opacity = 100
+                    gobjScripAddNewForm.Visible = True
+                    gobjScripAddNewForm.BringToFront()
+                    gobjScripAddNewForm.mintNumberOfLegs = legCount
                     gintScripAddLegCount = legCount
-                    CType(gobjScripAddNewForm, frmScripAddNew).AddScript(script)
-                    CType(gobjScripAddNewForm, frmScripAddNew).Activate()
+                    gobjScripAddNewForm.AddScript(script)
+                    gobjScripAddNewForm.Activate()
                     If Not gblnScripAddBarHeightSet Then
                         My.Forms.frmMDI.ElementHost1.Height = My.Forms.frmMDI.ElementHost1.Height + 23
                         gblnScripAddBarHeightSet = True
@@ -250,7 +250,7 @@ Partial Module 퀭
                 Catch ex As Exception
 
                 End Try
-                CType(gobjScripAddNewForm, frmScripAddNew).ResumeLayout()
+                gobjScripAddNewForm.ResumeLayout()
             End If
 
         Catch ex As Exception
@@ -308,26 +308,26 @@ Partial Module 퀭
                 gobjScripAddForm = New frmScripAdd
                 gobjMDIWindow.AddOwnedForm(gobjScripAddForm)
             End If
-            CType(gobjScripAddForm, frmScripAdd).setActiveMW = CType(lobj, frmMultiLegMW_1)
-            CType(gobjScripAddForm, frmScripAdd).setInitialInfo(legCount, firstList, secondList, thirdList, marketWatchId)
+            gobjScripAddForm.setActiveMW = CType(lobj, frmMultiLegMW_1)
+            gobjScripAddForm.setInitialInfo(legCount, firstList, secondList, thirdList, marketWatchId)
             Try
-                CType(gobjScripAddForm, frmScripAdd).Visible = False
-                CType(gobjScripAddForm, frmScripAdd).SuspendLayout()
-                CType(gobjScripAddForm, frmScripAdd).MinimumSize = New Size(1250, 70)
-                CType(gobjScripAddForm, frmScripAdd).MaximumSize = New Size(1250, 70)
-                CType(gobjScripAddForm, frmScripAdd).Size = New Size(1250, 70)
-                CType(gobjScripAddForm, frmScripAdd).Size = New Size(1250, 70)
-                CType(gobjScripAddForm, frmScripAdd).큕.MinimumSize = New Size(1250, 70)
-                CType(gobjScripAddForm, frmScripAdd).큕.MaximumSize = New Size(1250, 70)
-                CType(gobjScripAddForm, frmScripAdd).큕.Size = New Size(1250, 70)
-                CType(gobjScripAddForm, frmScripAdd).큕.Size = New Size(1250, 70)
-                CType(gobjScripAddForm, frmScripAdd).Show()
-                CType(gobjScripAddForm, frmScripAdd).AddScript(script)
-                CType(gobjScripAddForm, frmScripAdd).Activate()
+                gobjScripAddForm.Visible = False
+                gobjScripAddForm.SuspendLayout()
+                gobjScripAddForm.MinimumSize = New Size(1250, 70)
+                gobjScripAddForm.MaximumSize = New Size(1250, 70)
+                gobjScripAddForm.Size = New Size(1250, 70)
+                gobjScripAddForm.Size = New Size(1250, 70)
+                gobjScripAddForm.큕.MinimumSize = New Size(1250, 70)
+                gobjScripAddForm.큕.MaximumSize = New Size(1250, 70)
+                gobjScripAddForm.큕.Size = New Size(1250, 70)
+                gobjScripAddForm.큕.Size = New Size(1250, 70)
+                gobjScripAddForm.Show()
+                gobjScripAddForm.AddScript(script)
+                gobjScripAddForm.Activate()
             Catch ex As Exception
 
             End Try
-            CType(gobjScripAddForm, frmScripAdd).ResumeLayout()
+            gobjScripAddForm.ResumeLayout()
         Catch ex As Exception
         End Try
     End Sub

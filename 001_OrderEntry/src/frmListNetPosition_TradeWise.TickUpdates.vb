@@ -38,8 +38,8 @@ Partial Public Class frmListNetPosition_TradeWise
     Private 퀤퀤 As Short
     Private 퀤퀛 As Short
     Private 퀤퀗 As Short
-    Private 퀤큂 As Short
-    Private mintMTMColumnIndex As Short
+    Private mshtPriceColumnIndex As Short
+    Private mshtMTMColumnIndex As Short
     Private 퀤큖 As Short
     Private 퀤퀁 As Short
     Private 퀤큢 As Short
@@ -67,8 +67,8 @@ Partial Public Class frmListNetPosition_TradeWise
     Private 퀤큩 As Short
 
     ''' <summary>
-    ''' Writes a tick into one row: the price goes to column 퀤큂, and two profit or loss amounts go
-    ''' to columns 퀤큖 and mintMTMColumnIndex. A non-numeric price leaves the row untouched. isNewRecord switches
+    ''' Writes a tick into one row: the price goes to column mshtPriceColumnIndex, and two profit or loss amounts go
+    ''' to columns 퀤큖 and mshtMTMColumnIndex. A non-numeric price leaves the row untouched. isNewRecord switches
     ''' both the read and the writes to the ...New variants, so they must stay paired.
     ''' </summary>
     Private Sub ApplyTickToRow(price As String, rowIndex As Integer, lotSize As String, marketType As String, tokenKey As String, multiplier As Double, Optional isNewRecord As Boolean = False)
@@ -151,21 +151,21 @@ Partial Public Class frmListNetPosition_TradeWise
                 If secondQty = 0 Then
                     secondValue = 0.0
                 End If
-                If 퀤큂 >= 0 Then
+                If mshtPriceColumnIndex >= 0 Then
                     If useNew Then
                         ' The last FormatNumber argument is GroupDigits. The detached list gets
                         ' thousands separators ("12,345.60") and the other list gets none
                         ' ("12345.60").
                         If USE_DETACHED_LIST Then
-                            listView.SetModifiedValueToRecordNew(FormatNumber(CDbl(price), mktvalue, TriState.True, , TriState.True), rowIndex, 퀤큂, False, True)
+                            listView.SetModifiedValueToRecordNew(FormatNumber(CDbl(price), mktvalue, TriState.True, , TriState.True), rowIndex, mshtPriceColumnIndex, False, True)
                         Else
-                            listView.SetModifiedValueToRecordNew(FormatNumber(CDbl(price), mktvalue, TriState.True, , TriState.False), rowIndex, 퀤큂, False, True)
+                            listView.SetModifiedValueToRecordNew(FormatNumber(CDbl(price), mktvalue, TriState.True, , TriState.False), rowIndex, mshtPriceColumnIndex, False, True)
                         End If
                     Else
                         If USE_DETACHED_LIST Then
-                            listView.SetModifiedValueToRecord(FormatNumber(CDbl(price), mktvalue, TriState.True, , TriState.True), rowIndex, 퀤큂, False, True)
+                            listView.SetModifiedValueToRecord(FormatNumber(CDbl(price), mktvalue, TriState.True, , TriState.True), rowIndex, mshtPriceColumnIndex, False, True)
                         Else
-                            listView.SetModifiedValueToRecord(FormatNumber(CDbl(price), mktvalue, TriState.True, , TriState.False), rowIndex, 퀤큂, False, True)
+                            listView.SetModifiedValueToRecord(FormatNumber(CDbl(price), mktvalue, TriState.True, , TriState.False), rowIndex, mshtPriceColumnIndex, False, True)
                         End If
                     End If
                 End If
@@ -190,11 +190,11 @@ Partial Public Class frmListNetPosition_TradeWise
                                 listView.SetModifiedValueToRecordNew(FormatNumber(firstValue, 2, TriState.True, , TriState.False), rowIndex, 퀤큖, False, True)
                             End If
                         End If
-                        If mintMTMColumnIndex >= 0 Then
+                        If mshtMTMColumnIndex >= 0 Then
                             If USE_DETACHED_LIST Then
-                                listView.SetModifiedValueToRecordNew(FormatNumber(secondValue, 2, TriState.True, , TriState.True), rowIndex, mintMTMColumnIndex, False, True)
+                                listView.SetModifiedValueToRecordNew(FormatNumber(secondValue, 2, TriState.True, , TriState.True), rowIndex, mshtMTMColumnIndex, False, True)
                             Else
-                                listView.SetModifiedValueToRecordNew(FormatNumber(secondValue, 2, TriState.True, , TriState.False), rowIndex, mintMTMColumnIndex, False, True)
+                                listView.SetModifiedValueToRecordNew(FormatNumber(secondValue, 2, TriState.True, , TriState.False), rowIndex, mshtMTMColumnIndex, False, True)
                             End If
                         End If
                     Else
@@ -205,11 +205,11 @@ Partial Public Class frmListNetPosition_TradeWise
                                 listView.SetModifiedValueToRecord(FormatNumber(firstValue, 2, TriState.True, , TriState.False), rowIndex, 퀤큖, False, True)
                             End If
                         End If
-                        If mintMTMColumnIndex >= 0 Then
+                        If mshtMTMColumnIndex >= 0 Then
                             If USE_DETACHED_LIST Then
-                                listView.SetModifiedValueToRecord(FormatNumber(secondValue, 2, TriState.True, , TriState.True), rowIndex, mintMTMColumnIndex, False, True)
+                                listView.SetModifiedValueToRecord(FormatNumber(secondValue, 2, TriState.True, , TriState.True), rowIndex, mshtMTMColumnIndex, False, True)
                             Else
-                                listView.SetModifiedValueToRecord(FormatNumber(secondValue, 2, TriState.True, , TriState.False), rowIndex, mintMTMColumnIndex, False, True)
+                                listView.SetModifiedValueToRecord(FormatNumber(secondValue, 2, TriState.True, , TriState.False), rowIndex, mshtMTMColumnIndex, False, True)
                             End If
                         End If
                     End If
@@ -222,11 +222,11 @@ Partial Public Class frmListNetPosition_TradeWise
                                 listView.SetModifiedValueToRecordNew(FormatNumber(firstValue, 2, TriState.True, , TriState.False), rowIndex, 퀤큖, False, True)
                             End If
                         End If
-                        If mintMTMColumnIndex >= 0 Then
+                        If mshtMTMColumnIndex >= 0 Then
                             If USE_DETACHED_LIST Then
-                                listView.SetModifiedValueToRecordNew(FormatNumber(secondValue, 2, TriState.True, , TriState.True), rowIndex, mintMTMColumnIndex, False, True)
+                                listView.SetModifiedValueToRecordNew(FormatNumber(secondValue, 2, TriState.True, , TriState.True), rowIndex, mshtMTMColumnIndex, False, True)
                             Else
-                                listView.SetModifiedValueToRecordNew(FormatNumber(secondValue, 2, TriState.True, , TriState.False), rowIndex, mintMTMColumnIndex, False, True)
+                                listView.SetModifiedValueToRecordNew(FormatNumber(secondValue, 2, TriState.True, , TriState.False), rowIndex, mshtMTMColumnIndex, False, True)
                             End If
                         End If
                     Else
@@ -237,11 +237,11 @@ Partial Public Class frmListNetPosition_TradeWise
                                 listView.SetModifiedValueToRecord(FormatNumber(firstValue, 2, TriState.True, , TriState.False), rowIndex, 퀤큖, False, True)
                             End If
                         End If
-                        If mintMTMColumnIndex >= 0 Then
+                        If mshtMTMColumnIndex >= 0 Then
                             If USE_DETACHED_LIST Then
-                                listView.SetModifiedValueToRecord(FormatNumber(secondValue, 2, TriState.True, , TriState.True), rowIndex, mintMTMColumnIndex, False, True)
+                                listView.SetModifiedValueToRecord(FormatNumber(secondValue, 2, TriState.True, , TriState.True), rowIndex, mshtMTMColumnIndex, False, True)
                             Else
-                                listView.SetModifiedValueToRecord(FormatNumber(secondValue, 2, TriState.True, , TriState.False), rowIndex, mintMTMColumnIndex, False, True)
+                                listView.SetModifiedValueToRecord(FormatNumber(secondValue, 2, TriState.True, , TriState.False), rowIndex, mshtMTMColumnIndex, False, True)
                             End If
                         End If
                     End If
@@ -296,8 +296,8 @@ Partial Public Class frmListNetPosition_TradeWise
             퀤퀤 = listIndexGetter.GetColumnIndex(a.fn.큱큄())
             퀤퀛 = listIndexGetter.GetColumnIndex(a.fn.큱큏())
             퀤퀗 = listIndexGetter.GetColumnIndex(a.fn.퀖큹())
-            퀤큂 = listIndexGetter.GetColumnIndex(a.fn.큱큚())
-            mintMTMColumnIndex = listIndexGetter.GetColumnIndex(a.fn.퀻퀭())
+            mshtPriceColumnIndex = listIndexGetter.GetColumnIndex(a.fn.큱큚())
+            mshtMTMColumnIndex = listIndexGetter.GetColumnIndex(a.fn.퀻퀭())
             퀤큖 = listIndexGetter.GetColumnIndex(a.fn.큱퀮())
             퀤퀁 = listIndexGetter.GetColumnIndex(a.fn.퀢())
             퀤큢 = listIndexGetter.GetColumnIndex(a.fn.큱퀼())
@@ -523,7 +523,7 @@ Partial Public Class frmListNetPosition_TradeWise
 
     ''' <summary>
     ''' In either cash-margin mode the price comes from the local market store. If that yields 0, or
-    ''' neither mode is on, the value in column 퀤큂 is used instead, which is the cell ApplyTickToRow
+    ''' neither mode is on, the value in column mshtPriceColumnIndex is used instead, which is the cell ApplyTickToRow
     ''' writes prices to. An exception is logged and 0, or whatever was read before it, is returned.
     ''' </summary>
     Private Function GetLastTradedPrice(ByVal token As String, ByVal exchange As String, ByVal market As String, ByVal rowIndex As Short) As Double
@@ -536,7 +536,7 @@ Partial Public Class frmListNetPosition_TradeWise
             If ltp = 0.0 Then
                 ' A non-numeric cell fails the conversion to Double, so the failure is logged and
                 ' 0 is returned.
-                arOfCellVal = Me.FastUltraWebListView.GetItemAt(rowIndex, 퀤큂)
+                arOfCellVal = Me.FastUltraWebListView.GetItemAt(rowIndex, mshtPriceColumnIndex)
                 ltp = arOfCellVal
             End If
         Catch ex As Exception

@@ -80,7 +80,7 @@ Partial Public Class frmListNetPosition_TradeWise
             If Me.퀤큐 >= 0 Then newValue4 = CDbl(e.getField(5, Me.퀤큐))
             If Me.퀤퀛 >= 0 Then newQty5 = CLng(e.getField(5, Me.퀤퀛))
             If Me.퀤퀗 >= 0 Then newValue5 = CDbl(e.getField(5, Me.퀤퀗))
-            If Me.mintMTMColumnIndex >= 0 Then newMtm = CDbl(e.getField(5, Me.mintMTMColumnIndex))
+            If Me.mshtMTMColumnIndex >= 0 Then newMtm = CDbl(e.getField(5, Me.mshtMTMColumnIndex))
             If Me.퀤큖 >= 0 Then newValue6 = CDbl(e.getField(5, Me.퀤큖))
             If Me.퀤큘 >= 0 Then oldQty1 = CLng(Me.퀭().GetItemAt(CInt(m), Me.퀤큘))
             If Me.퀤퀕 >= 0 Then oldValue1 = CDbl(Me.퀭().GetItemAt(CInt(m), Me.퀤퀕))
@@ -92,7 +92,7 @@ Partial Public Class frmListNetPosition_TradeWise
             If Me.퀤큐 >= 0 Then oldValue4 = CDbl(Me.퀭().GetItemAt(CInt(m), Me.퀤큐))
             If Me.퀤퀛 >= 0 Then oldQty5 = CLng(Me.퀭().GetItemAt(CInt(m), Me.퀤퀛))
             If Me.퀤퀗 >= 0 Then oldValue5 = CDbl(Me.퀭().GetItemAt(CInt(m), Me.퀤퀗))
-            If Me.mintMTMColumnIndex >= 0 Then oldMtm = CDbl(Me.퀭().GetItemAt(CInt(m), Me.mintMTMColumnIndex))
+            If Me.mshtMTMColumnIndex >= 0 Then oldMtm = CDbl(Me.퀭().GetItemAt(CInt(m), Me.mshtMTMColumnIndex))
             If Me.퀤큖 >= 0 Then oldValue6 = CDbl(Me.퀭().GetItemAt(CInt(m), Me.퀤큖))
             ' With the default m of -1 nothing is subtracted, so the record is treated as an added
             ' trade.
@@ -275,8 +275,8 @@ Partial Public Class frmListNetPosition_TradeWise
                     If Me.퀤퀒 >= 0 Then
                         sellValue += CType(.GetValueOfObjectAt(o, Me.퀤퀒).Trim, Double)
                     End If
-                    If Me.mintMTMColumnIndex >= 0 Then
-                        mtmTotal += CType(.GetValueOfObjectAt(o, Me.mintMTMColumnIndex).Trim, Double)
+                    If Me.mshtMTMColumnIndex >= 0 Then
+                        mtmTotal += CType(.GetValueOfObjectAt(o, Me.mshtMTMColumnIndex).Trim, Double)
                     End If
                 End With
             Next
@@ -292,7 +292,7 @@ Partial Public Class frmListNetPosition_TradeWise
             Dim y As Double = Nothing
             y = Me.퀤큫
             Me.ShowTotals(Me.퀤퀼, Me.퀤큀, Me.퀤큷, Me.퀤퀑, Me.퀤큑, y)
-            Logger.WriteLog(a.fn.퀻퀔() & Me.퀤큫 & a.fn.큋퀺() & y & a.fn.큋큮() & Me.mintMTMColumnIndex)
+            Logger.WriteLog(a.fn.퀻퀔() & Me.퀤큫 & a.fn.큋퀺() & y & a.fn.큋큮() & Me.mshtMTMColumnIndex)
             y = Nothing
         Catch ex As Exception
 

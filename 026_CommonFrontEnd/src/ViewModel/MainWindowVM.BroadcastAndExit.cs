@@ -62,7 +62,7 @@ public sealed partial class MainWindowVM : BaseViewModel, INotifyPropertyChanged
                     // it is closed before a new one opens.
                     if (obj.IndexCode == 1 && blackWindowCycleArmed)
                     {
-                        싥싓 = false;
+                        blackWindowBandOpened = false;
                         // firstBandDue starts a 0–19 band without closing anything. blackWindowTick and DummyVal keep the
                         // tick that opened the window so the later close can use the same object
                         // and value.
@@ -71,7 +71,7 @@ public sealed partial class MainWindowVM : BaseViewModel, INotifyPropertyChanged
                             firstBandDue = false;
                             secondBandDue = true;
                             thirdBandDue = false;
-                            싥싓 = true;
+                            blackWindowBandOpened = true;
                             callformblackwindow(obj, false, obj.IndexValue, false);
                             blackWindowTick = obj;
                             DummyVal = obj.IndexValue;
@@ -81,7 +81,7 @@ public sealed partial class MainWindowVM : BaseViewModel, INotifyPropertyChanged
                             firstBandDue = false;
                             secondBandDue = false;
                             thirdBandDue = true;
-                            싥싓 = true;
+                            blackWindowBandOpened = true;
 
                             //This call will close the opened black window at the end of 20 Seconds.
                             callformblackwindow(blackWindowTick, true, DummyVal, false);
@@ -96,7 +96,7 @@ public sealed partial class MainWindowVM : BaseViewModel, INotifyPropertyChanged
                             firstBandDue = false;
                             secondBandDue = false;
                             thirdBandDue = true;
-                            싥싓 = true;
+                            blackWindowBandOpened = true;
                             callformblackwindow(obj, false, obj.IndexValue, false);
                             blackWindowTick = obj;
                             DummyVal = obj.IndexValue;
@@ -107,7 +107,7 @@ public sealed partial class MainWindowVM : BaseViewModel, INotifyPropertyChanged
                             firstBandDue = true;
                             secondBandDue = false;
                             thirdBandDue = false;
-                            싥싓 = true;
+                            blackWindowBandOpened = true;
 
                             //This call will close the opened black window at the end of 40 Seconds.
                             callformblackwindow(blackWindowTick, true, DummyVal, false);
@@ -121,7 +121,7 @@ public sealed partial class MainWindowVM : BaseViewModel, INotifyPropertyChanged
                             firstBandDue = true;
                             secondBandDue = false;
                             thirdBandDue = false;
-                            싥싓 = true;
+                            blackWindowBandOpened = true;
                             callformblackwindow(obj, false, obj.IndexValue, false);
                             blackWindowTick = obj;
                             DummyVal = obj.IndexValue;
@@ -131,7 +131,7 @@ public sealed partial class MainWindowVM : BaseViewModel, INotifyPropertyChanged
                             firstBandDue = false;
                             secondBandDue = true;
                             thirdBandDue = false;
-                            싥싓 = true;
+                            blackWindowBandOpened = true;
 
                             //This call will close the opened black window at the end of 20 Seconds.
                             callformblackwindow(blackWindowTick, true, DummyVal, false);
@@ -588,7 +588,7 @@ public sealed partial class MainWindowVM : BaseViewModel, INotifyPropertyChanged
 
     public static void SendTradeRequest()
     {
-        쌣슳 = new TradeRequest();
+        tradeRequest = new TradeRequest();
         // Admin sends the trade request on a background thread. Trader first opens the bulletin
         // board, and failures there are only logged. The finally block makes sure the personal
         // download window and the price-request thread still start.
@@ -929,9 +929,9 @@ public static void Readlogfiles(string FilePath, string seperator)
             fs = null;
             // This closes and clears a static stream held by the class, so a later call starts
             // without a stale handle.
-            if (싥슰 != null)
-                싥슰.Close();
-            싥슰 = null;
+            if (logReadWriter != null)
+                logReadWriter.Close();
+            logReadWriter = null;
         }
     
     }

@@ -266,25 +266,25 @@ namespace CommonFrontEnd.ViewModel
                         MainWindowVM.BlockDealTradeWriter = null;
                     }
 
-                    if (싥싫 != null)
+                    if (allTradeFileWriter != null)
                     {
-                        싥싫.Close();
-                        싥싫 = null;
+                        allTradeFileWriter.Close();
+                        allTradeFileWriter = null;
                     }
-                    if (싥쌑 != null)
+                    if (tradeDateFileWriter != null)
                     {
-                        싥쌑.Close();
-                        싥쌑 = null;
+                        tradeDateFileWriter.Close();
+                        tradeDateFileWriter = null;
                     }
-                    if (싥싹 != null)
+                    if (marketMessageFileWriter != null)
                     {
-                        싥싹.Close();
-                        싥싹 = null;
+                        marketMessageFileWriter.Close();
+                        marketMessageFileWriter = null;
                     }
-                    if (싥십 != null)
+                    if (orderEventFileWriter != null)
                     {
-                        싥십.Close();
-                        싥십 = null;
+                        orderEventFileWriter.Close();
+                        orderEventFileWriter = null;
                     }
                     if (HelpFileCHMProcess != null)
                     {

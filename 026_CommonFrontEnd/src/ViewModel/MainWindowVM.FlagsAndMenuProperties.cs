@@ -300,10 +300,10 @@ namespace CommonFrontEnd.ViewModel
 
         public static string MenuVisibility_Expander
         {
-            get { return 쌣슺; }
+            get { return _expanderMenuVisibility; }
             set
             {
-                쌣슺 = value;
+                _expanderMenuVisibility = value;
                 OnStaticPropertyChanged(b.wn.싪쌈());
 
             }
@@ -789,7 +789,7 @@ namespace CommonFrontEnd.ViewModel
                 // A window created just above has not loaded yet, so IsLoaded is false here.
                 // Whether it is replaced with a second new instance depends on the flag it is
                 // compared with.
-                if ((MR_Win.IsLoaded) != 싥싄)
+                if ((MR_Win.IsLoaded) != marketReportsLoaded)
                     MR_Win = new CommonFrontEnd.View.MarketReports();
                 MR_Win.Activate();
                 MR_Win.Owner = Application.Current.MainWindow;

@@ -273,11 +273,11 @@ namespace CommonFrontEnd.ViewModel
 								// The file is deleted only when no writer exists yet in this run.
 								// The trade file is therefore rebuilt from scratch each session
 								// and appended to after that.
-								if (싥쌑 == null)
+								if (tradeDateFileWriter == null)
 									if (File.Exists(TradeFilepath))
 										File.Delete(Path.GetFullPath(TradeFilepath));
 
-								if (싥쌑 == null) 싥쌑 = new StreamWriter(TradeFilepath, true, CommonFrontEnd.Common.CommonFunctions.PipeFormatEncoder());
+								if (tradeDateFileWriter == null) tradeDateFileWriter = new StreamWriter(TradeFilepath, true, CommonFrontEnd.Common.CommonFunctions.PipeFormatEncoder());
                                 string scripID;
                                 // The scrip id is cut or space-padded to exactly 11 characters and
                                 // the group to 2, so these columns keep a fixed width.
@@ -316,8 +316,8 @@ namespace CommonFrontEnd.ViewModel
                                     b.wn.싇쌝() + oTradeUMS.TimeOnly + b.wn.신슷() + oTradeUMS.Year +
                                     b.wn.쌢십() + oTradeUMS.Month.ToString(b.wn.싴싄()) + b.wn.쌢십() + oTradeUMS.Day.ToString(b.wn.싴싄()) + b.wn.신슷() + oTradeUMS.Client + b.wn.신슷() + oTradeUMS.BSFlag +
                                     b.wn.신슷() + oTradeUMS.OrderType + b.wn.신슷() + oTradeUMS.OrderID.ToString() + b.wn.신슷() + oTradeUMS.ClientType + b.wn.신슷() + isinNo + b.wn.신슷() + ScripGroup + b.wn.신슷() + oTradeUMS.SettlNo[2].ToString() + b.wn.쌛슲();
-                                 싥쌑.WriteLine(value);
-								 싥쌑.Flush();
+                                 tradeDateFileWriter.WriteLine(value);
+								 tradeDateFileWriter.Flush();
                             }
                             else
                             {
@@ -330,11 +330,11 @@ namespace CommonFrontEnd.ViewModel
                                     Directory.CreateDirectory(directoryName);   
                                 }
                                 TradeFilepath = TradeFolder.ToString() + TradeFileName;
-								if (싥싫 == null)
+								if (allTradeFileWriter == null)
 									if (File.Exists(TradeFilepath))
 										File.Delete(Path.GetFullPath(TradeFilepath));
 
-								if (싥싫 == null) 싥싫 = new StreamWriter(TradeFilepath, true, CommonFrontEnd.Common.CommonFunctions.PipeFormatEncoder());
+								if (allTradeFileWriter == null) allTradeFileWriter = new StreamWriter(TradeFilepath, true, CommonFrontEnd.Common.CommonFunctions.PipeFormatEncoder());
 
                                 var scripID = string.Empty;
                                 if (oTradeUMS.Segment == b.wn.슶쌞() || oTradeUMS.Segment == b.wn.쌛싎())
@@ -399,15 +399,15 @@ namespace CommonFrontEnd.ViewModel
                                         oTradeUMS.SettlNo[2].ToString() + b.wn.쌛슲();
                                 #endregion tradelog
 
-                                싥싫.WriteLine(value);
-								싥싫.Flush();
+                                allTradeFileWriter.WriteLine(value);
+								allTradeFileWriter.Flush();
                             }
                         }
                         break;
                     case var case2 when case2 == b.wn.싰승():
                         String value1 = String.Empty;
 
-                        if (싥싹 == null)
+                        if (marketMessageFileWriter == null)
                         {
                             if (SessionData.GETInstance.IsInstTerminal)
                             {
@@ -427,13 +427,13 @@ namespace CommonFrontEnd.ViewModel
                             // this happened and stays true for the rest of the run.
                             if (!File.Exists(TradeFilepath))
                             {
-                                싥싹 = new StreamWriter(TradeFilepath, true);
-								싥싹.WriteLine(b.wn.싇쌂());
+                                marketMessageFileWriter = new StreamWriter(TradeFilepath, true);
+								marketMessageFileWriter.WriteLine(b.wn.싇쌂());
                                tradeFileHeaderWritten = true;
                             }
                             else
                             {
-                                싥싹 = new StreamWriter(TradeFilepath, true, Encoding.UTF8);
+                                marketMessageFileWriter = new StreamWriter(TradeFilepath, true, Encoding.UTF8);
                             }
 
                         }
@@ -454,7 +454,7 @@ namespace CommonFrontEnd.ViewModel
                         {
                             if (!tradeFileHeaderWritten)
                             {
-                                싥싹.WriteLine(싥싹.NewLine);
+                                marketMessageFileWriter.WriteLine(marketMessageFileWriter.NewLine);
                             }
                         }                                                      
                                                                    
@@ -471,8 +471,8 @@ namespace CommonFrontEnd.ViewModel
                             if (!string.IsNullOrEmpty(cmodel.Message))
                             {
                                 value1 = cmodel.Time + b.wn.신쌍() + cmodel.MessageType.ToString() + b.wn.신쌍() + cmodel.ActivityName + b.wn.신쌍() + cmodel.CollatedCat + b.wn.신쌍() + Marketcategory + b.wn.신쌍() + cmodel.Message;
-                                 싥싹.WriteLine(value1);
-                                 싥싹.Flush();
+                                 marketMessageFileWriter.WriteLine(value1);
+                                 marketMessageFileWriter.Flush();
                             }                            
                         break;
                     case var case3 when case3 == b.wn.슨슸():
@@ -481,7 +481,7 @@ namespace CommonFrontEnd.ViewModel
                         string inputString3 = string.Empty;
 						string TriggerPrice = string.Empty;
 
-						if (싥십 == null)
+						if (orderEventFileWriter == null)
                         {
                             TradeFileName = String.Format(b.wn.싇싞(), folderdate.Date.ToString(b.wn.슻싂()),
                             folderdate.Date.ToString(b.wn.슻쌒()), SessionData.GETInstance.TodaysDateTime.ToString(b.wn.슻식()),
@@ -498,12 +498,12 @@ namespace CommonFrontEnd.ViewModel
                             // new, and an existing file is appended to.
                             if (!File.Exists(TradeFilepath))
                             {
-                                싥십 = new StreamWriter(TradeFilepath, true);
-								싥십.WriteLine(b.wn.싇싲());
+                                orderEventFileWriter = new StreamWriter(TradeFilepath, true);
+								orderEventFileWriter.WriteLine(b.wn.싇싲());
                             }
                             else
                             {
-                                싥십 = new StreamWriter(TradeFilepath, true, Encoding.UTF8);
+                                orderEventFileWriter = new StreamWriter(TradeFilepath, true, Encoding.UTF8);
                             }
                         }
 
@@ -554,8 +554,8 @@ namespace CommonFrontEnd.ViewModel
                         // the full line built here.
                         inputString1 = oOrderModel.BuySellIndicator + b.wn.신쌍() + oOrderModel.Symbol + b.wn.신쌍() + oOrderModel.OriginalQty.ToString() + b.wn.신쌍() + oOrderModel.RevealQty.ToString() + b.wn.신쌍() + oOrderModel.Price.ToString() + b.wn.신쌍() + TriggerPrice + b.wn.신쌍() + oOrderModel.Time + b.wn.신쌍() + oOrderModel.OrderNumber + b.wn.신쌍() + oOrderModel.OrderType + b.wn.신쌍() + oOrderModel.ClientId + b.wn.신쌍() + oOrderModel.ClientType + b.wn.신쌍() + inputString2 + b.wn.신쌍() + inputString3 + b.wn.신쌍() + inputString1 + b.wn.신쌍() + oOrderModel.ParticipantCode;
 
-                         싥십.WriteLine(inputString1);
-						 싥십.Flush();
+                         orderEventFileWriter.WriteLine(inputString1);
+						 orderEventFileWriter.Flush();
                         break;
                     default:
                         {

@@ -79,12 +79,12 @@ namespace CommonFrontEnd.ViewModel
         // and the 20-second bands their ticks fall in.
         private static Model.IdicesDetailsMain blackWindowTick;
         private static double sensexValue, sensexIndicativeClose, sensexPreviousClose, sensexChange, sensexCloseChange, bankexIndicativeClose, bankexPreviousClose, bankexCloseChange;
-        private static bool blackWindowCycleArmed, firstBandDue, secondBandDue, thirdBandDue, 싥싓, reapplyCorporateActionColumnProfiling, tradeFileHeaderWritten, 싥쌐, 싥싄;
+        private static bool blackWindowCycleArmed, firstBandDue, secondBandDue, thirdBandDue, blackWindowBandOpened, reapplyCorporateActionColumnProfiling, tradeFileHeaderWritten, 싥쌐, marketReportsLoaded;
 
         // The writers of the trade and message logs.
-        private static StreamWriter 싥쌑, 싥싫, 싥싹, 싥십, 싥슰, sw;
+        private static StreamWriter tradeDateFileWriter, allTradeFileWriter, marketMessageFileWriter, orderEventFileWriter, logReadWriter, sw;
         private static ProcessStartInfo info;
-        private static TradeRequest 쌣슳;
+        private static TradeRequest tradeRequest;
         private static List<int> institueInstructionSplitIDList;
 
         /// <summary>The window handle alerts are posted to while the window-message alert mode is on.</summary>
@@ -144,7 +144,7 @@ namespace CommonFrontEnd.ViewModel
         private static bool _auctionEnableFlag;
         private static string _titleTWSMainWindow;
         private static string _instCustColFileSave;
-        private static string 쌣슺;
+        private static string _expanderMenuVisibility;
         private static string _adminDealerpswdRstVisibility;
         private static RelayCommand _loadCMW;
         private static RelayCommand _saudas;

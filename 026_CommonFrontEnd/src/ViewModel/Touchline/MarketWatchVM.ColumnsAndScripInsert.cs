@@ -290,7 +290,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
                 while (oSQLiteDataReader.Read())
                 {
                     string scriptcolumnnames_tx = oSQLiteDataReader[MarketWatchConstants.scriptnamet]?.ToString().Trim();
-                    싈슨.Add(scriptcolumnnames_tx);
+                    scripColumnNames.Add(scriptcolumnnames_tx);
                 }
             }
             catch (Exception Ex)
@@ -381,7 +381,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
                 }
 
                 int ScripCode = Convert.ToInt32(ScripCodeOnScriptID);
-                실쌋 = null;
+                insertedScripRow = null;
                 MarketWatchModel model1 = new MarketWatchModel();
                 model1.Scriptcode0 = Convert.ToInt32(ScripCode);
                 model1.ScriptId0 = CommonFunctions.GetScripId(ScripCode, MarketWatchConstants.scripId, CommonFunctions.GetSegmentID(ScripCode)).Trim();
@@ -522,7 +522,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
                     return;
                 }
                 int ScripCode = Convert.ToInt32(ScripCodeOnScriptID);
-                실쌋 = null;
+                insertedScripRow = null;
                 MarketWatchModel model1 = new MarketWatchModel();
                 model1.Scriptcode0 = Convert.ToInt32(ScripCode);
                 model1.ScriptId0 = objRecordHelper.records[1][37];

@@ -24,9 +24,9 @@ namespace CommonFrontEnd.ViewModel.Touchline
         private TimeSpan lastSearchKeyTime;
         private string typedSearchText = string.Empty;
         private static long selectedScripCode;
-        private static readonly List<string> 싈슨 = new List<string>();
+        private static readonly List<string> scripColumnNames = new List<string>();
         private static bool 실슻;
-        private MarketWatchModel 실쌋;
+        private MarketWatchModel insertedScripRow;
 
         // The row being dragged, and whether the columns come from the market watch policy.
         private MarketWatchModel currentDraggedMWItem;

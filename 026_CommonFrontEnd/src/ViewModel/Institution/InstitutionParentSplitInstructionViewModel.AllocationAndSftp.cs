@@ -41,7 +41,7 @@ namespace CommonFrontEnd.ViewModel.Institution
 
 			try
 			{
-				foreach (int parentID in 쌔슺.Keys)
+				foreach (int parentID in reportedSplitIDsByParent.Keys)
 				{
 					string buyMemberBatchCPCode = string.Empty;
 						string equilibriumInstId;
@@ -77,7 +77,7 @@ namespace CommonFrontEnd.ViewModel.Institution
 					Price = Convert.ToDouble(MainWindowVM.GetInstance.ParentInstructionMemory[parentID].ConditionPrice) * ConstantDigit.Integer_100;
 					parentInternalRemarks = MainWindowVM.GetInstance.ParentInstructionMemory[parentID].InternalRemarks;
 
-					foreach (int splitID in 쌔슺[parentID])
+					foreach (int splitID in reportedSplitIDsByParent[parentID])
 					{
 						double splitPrice = Convert.ToDouble(MainWindowVM.GetInstance.SplitInstructionMemory[splitID].ConditionPrice) * ConstantDigit.Integer_100;
 						string splitOrSlipParticipantID = MainWindowVM.GetInstance.SplitInstructionMemory[splitID].Instruction;
@@ -166,9 +166,9 @@ namespace CommonFrontEnd.ViewModel.Institution
 			{
 				try
 				{
-					if (쌔슺 != null)
+					if (reportedSplitIDsByParent != null)
 					{
-						쌔슺.Clear();
+						reportedSplitIDsByParent.Clear();
 					}
 
 					if (IsIncrementalFile)
@@ -179,8 +179,8 @@ namespace CommonFrontEnd.ViewModel.Institution
 						TitleBarHelperClass.WritePrivateProfileString(Constants.SemiColon, Constants.AllocationReportLastCalled, todaysDateTime.ToString(Constants.Ordinalss_dd_MMM_yy_HH_mm_ss_fff), MainWindowVM.INSTINIPath.ToString());
 					}
 
-					쌔슺 = new Dictionary<int, List<int>>();
-					쌔싊 = new Dictionary<int, List<int>>();
+					reportedSplitIDsByParent = new Dictionary<int, List<int>>();
+					checkedSplitIDsByParent = new Dictionary<int, List<int>>();
 
 					foreach (KeyValuePair<int, List<int>> Links in MainWindowVM.GetInstance.ParentIDSplitIDpairMemory)
 					{
@@ -189,15 +189,15 @@ namespace CommonFrontEnd.ViewModel.Institution
 						// what the inner loop walks.
 						List<int> ParentSpliLinksCopy = new List<int>(Links.Value);
 						List<int> ParentSpliLinksCopy1 = new List<int>(Links.Value);
-						if (!쌔싊.ContainsKey(Links.Key))
+						if (!checkedSplitIDsByParent.ContainsKey(Links.Key))
 						{
-							쌔슺.Add(Links.Key, ParentSpliLinksCopy);
-							쌔싊.Add(Links.Key, ParentSpliLinksCopy1);
+							reportedSplitIDsByParent.Add(Links.Key, ParentSpliLinksCopy);
+							checkedSplitIDsByParent.Add(Links.Key, ParentSpliLinksCopy1);
 						}
 						else
 						{
-							쌔슺[Links.Key] = ParentSpliLinksCopy;
-							쌔싊[Links.Key] = ParentSpliLinksCopy1;
+							reportedSplitIDsByParent[Links.Key] = ParentSpliLinksCopy;
+							checkedSplitIDsByParent[Links.Key] = ParentSpliLinksCopy1;
 						}
 
 						// Reset for each parent so a change found under one parent never keeps
@@ -224,29 +224,29 @@ namespace CommonFrontEnd.ViewModel.Institution
 								//AMO was Denied at Dealer choice
 								if (MainWindowVM.GetInstance.SplitInstructionMemory[LinksID].InstructionStatus.ToString().Contains(Constants.Conditionally_Accepted) && MainWindowVM.GetInstance.SplitInstructionMemory[LinksID].AUDFlag == Constants.Type_A)
 								{
-									쌔싊[Links.Key].Remove(LinksID);
-									쌔슺[Links.Key].Remove(LinksID);
+									checkedSplitIDsByParent[Links.Key].Remove(LinksID);
+									reportedSplitIDsByParent[Links.Key].Remove(LinksID);
 									IsRequiredOrder = false;
 								}
 								else if ((!MainWindowVM.GetInstance.SplitInstructionMemory[LinksID].InstructionStatus.ToString().Contains(Constants.Accepted)) && (!MainWindowVM.GetInstance.SplitInstructionMemory[LinksID].InstructionStatus.ToString().Contains(Constants.StrSMUXProcessed)) && MainWindowVM.GetInstance.SplitInstructionMemory[LinksID].AUDFlag == Constants.Type_A)
 								{
-									쌔싊[Links.Key].Remove(LinksID);
-									쌔슺[Links.Key].Remove(LinksID);
+									checkedSplitIDsByParent[Links.Key].Remove(LinksID);
+									reportedSplitIDsByParent[Links.Key].Remove(LinksID);
 									IsRequiredOrder = false;
 								}
 								//ICE AO would not be populated
 								else if (MainWindowVM.GetInstance.SplitInstructionMemory[LinksID].AUDFlag == Constants.Type_N && MainWindowVM.GetInstance.SplitInstructionMemory[LinksID].SplitTradedQuantity <= 0 && MainWindowVM.GetInstance.SplitInstructionMemory[LinksID].InstructionStatus.ToString().Contains(Constants.Accepted))
 								{
-									쌔싊[Links.Key].Remove(LinksID);
-									쌔슺[Links.Key].Remove(LinksID);
+									checkedSplitIDsByParent[Links.Key].Remove(LinksID);
+									reportedSplitIDsByParent[Links.Key].Remove(LinksID);
 									IsRequiredOrder = false;
 								}
 								// Once every split of a parent has been filtered out, the parent
 								// is dropped from both dictionaries so it writes no empty block.
-								if (쌔싊[Links.Key].Count == 0)
+								if (checkedSplitIDsByParent[Links.Key].Count == 0)
 								{
-									쌔싊.Remove(Links.Key);
-									쌔슺.Remove(Links.Key);
+									checkedSplitIDsByParent.Remove(Links.Key);
+									reportedSplitIDsByParent.Remove(Links.Key);
 								}
 							}
 
@@ -257,22 +257,22 @@ namespace CommonFrontEnd.ViewModel.Institution
 								if (!IsRequiredOrder)
 								{
 									// Include Only required Orders in Allocation Report
-									쌔싊.Remove(Links.Key);
-									쌔슺.Remove(Links.Key);
+									checkedSplitIDsByParent.Remove(Links.Key);
+									reportedSplitIDsByParent.Remove(Links.Key);
 								}
 							}
 						}
 						else
 						{
-							쌔싊.Remove(Links.Key);
-							쌔슺.Remove(Links.Key);
+							checkedSplitIDsByParent.Remove(Links.Key);
+							reportedSplitIDsByParent.Remove(Links.Key);
 						}
 
 					}
 					// A file is created only when at least one parent survives filtering. A full
 					// run with nothing left shows a message instead, and an incremental run stays
 					// silent.
-					if (쌔싊.Count > 0)
+					if (checkedSplitIDsByParent.Count > 0)
 					{
 						// The completion message at the end of GenerateAllocationFile is shown
 						// only for full runs.

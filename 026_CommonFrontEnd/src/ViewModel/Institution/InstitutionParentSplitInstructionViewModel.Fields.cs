@@ -41,8 +41,8 @@ namespace CommonFrontEnd.ViewModel.Institution
         private StreamWriter allocationReportWriter;
 
         // Parent instruction id -> its split instruction ids, for the allocation report.
-        private Dictionary<int, List<int>> 쌔슺;
-        private Dictionary<int, List<int>> 쌔싊;
+        private Dictionary<int, List<int>> reportedSplitIDsByParent;
+        private Dictionary<int, List<int>> checkedSplitIDsByParent;
 
         private INSTAuthenticationProcessor instAuthenticationProcessor;
 

@@ -159,12 +159,12 @@ namespace CommonFrontEnd.ViewModel.Institution
         /// <summary>The allocation report of the accepted parents written to the file the user chose.</summary>
         private void SendParentRequestForAllocationReport(string filePath, bool isIncrementalFile)
         {
-            쌔슺 = new Dictionary<int, List<int>>();
+            reportedSplitIDsByParent = new Dictionary<int, List<int>>();
             foreach (KeyValuePair<int, List<int>> links in MainWindowVM.GetInstance.ParentIDSplitIDpairMemory)
             {
                 List<int> splits = links.Value.Where(id => MainWindowVM.GetInstance.SplitInstructionMemory.ContainsKey(id)).ToList();
                 if (ParentStatusValue(links.Key) != 0 && splits.Count > 0)
-                    쌔슺[links.Key] = splits;
+                    reportedSplitIDsByParent[links.Key] = splits;
             }
             ShowAllocationFileMessage = !isIncrementalFile;
             allocationReportStream = new FileStream(filePath, FileMode.Create, FileAccess.Write, FileShare.ReadWrite);

@@ -175,7 +175,7 @@ namespace CommonFrontEnd.ViewModel.Institution
                     TradedQuantity = objSplitInstructionParamsModel.SplitTradedQuantity.ToString();
                     // The split quantity is converted to Int64 here. Convert.ToInt64 throws if the
                     // saved quantity is not a whole number within range.
-                    쌘쌞 = Convert.ToInt64(objSplitInstructionParamsModel.SplitQuantity);
+                    previousSplitQuantity = Convert.ToInt64(objSplitInstructionParamsModel.SplitQuantity);
                     DisclosedQuantity = objSplitInstructionParamsModel.DisclosedQuantity;
                     Account = objSplitInstructionParamsModel.Account;
                     // First choice is the trader from the current MemberTraderList. When that

@@ -25,7 +25,7 @@ namespace CommonFrontEnd.ViewModel.Institution
         private bool isParentFullyTraded;
 
         // The split quantity before a modification.
-        private long 쌘쌞;
+        private long previousSplitQuantity;
 
         // The instructions being sent (ETI 4031 and 4032).
         private ParentInstructionModel parentInstructionRequest;

@@ -64,9 +64,9 @@ namespace CommonFrontEnd.ViewModel.Institution
             objSplitData.SplitQuantity = Split.Quantity;
             objSplitData.DisclosedQuantity = ConstantMessages.ONE;
             // Zero on a new split, because nothing has been sent before. On an edit it is the new
-            // split quantity minus the earlier amount in 쌘쌞. For example, 500 now and 300 before
+            // split quantity minus the earlier amount in previousSplitQuantity. For example, 500 now and 300 before
             // gives 200, and only that 200 is later taken off the parent's pending quantity.
-            objSplitData.SplitIncreamentalQuantity = string.IsNullOrWhiteSpace(SplitInstructionIdentifier) ? 0 : Convert.ToInt64(SplitQuantity) - 쌘쌞;
+            objSplitData.SplitIncreamentalQuantity = string.IsNullOrWhiteSpace(SplitInstructionIdentifier) ? 0 : Convert.ToInt64(SplitQuantity) - previousSplitQuantity;
             MemberTraderListFromMemberTraderName_SplitBatch(QuickSplitParentInstVM.GetInstance.SelectedBroker.BrokerName);
             objSplitData.IsGetParentInstruction = IsCopyParentInstruction;
             objSplitData.Instruction = MainWindowVM.GetInstance.ParentInstructionMemory[objSplitData.ParentInstructionID].Remarks;

@@ -293,9 +293,9 @@ namespace CommonFrontEnd.ViewModel.Institution
                                 Int64 ExchangePending = 0;
 
                                 // On the non-terminal path, the stored instruction quantity is
-                                // read into 쌘쌞 before the reduction check, so that field holds the
+                                // read into previousSplitQuantity before the reduction check, so that field holds the
                                 // pre-edit quantity from here on.
-                                쌘쌞 = Convert.ToInt64(MainWindowVM.GetInstance.InstructionMemory[SplitLatestInstructionID].Quantity);
+                                previousSplitQuantity = Convert.ToInt64(MainWindowVM.GetInstance.InstructionMemory[SplitLatestInstructionID].Quantity);
                                 ExchangePending = CommonFrontEnd.Common.CommonFunctions.GetTimeSlicePendigToSubmit(SplitLatestInstructionID);
                                 if (MainWindowVM.GetInstance.InstructionMemory[SplitLatestInstructionID].OtherTerminalQuantity > 0)
                                 {

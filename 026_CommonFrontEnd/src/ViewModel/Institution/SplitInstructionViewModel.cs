@@ -214,9 +214,9 @@ namespace CommonFrontEnd.ViewModel.Institution
             model.Account = Account;
             model.Retention = SelectedRetaintionType;
             model.InstructionType = SelectedOrderType;
-            model.SplitQuantity = string.IsNullOrWhiteSpace(SplitInstructionIdentifier) ? SplitQuantity : 쌘쌞.ToString();
+            model.SplitQuantity = string.IsNullOrWhiteSpace(SplitInstructionIdentifier) ? SplitQuantity : previousSplitQuantity.ToString();
             model.DisclosedQuantity = String.IsNullOrWhiteSpace(DisclosedQuantity) ? string.Empty : DisclosedQuantity;
-            model.SplitIncreamentalQuantity = string.IsNullOrWhiteSpace(SplitInstructionIdentifier) ? 0 : (Convert.ToInt64(SplitQuantity) - 쌘쌞);
+            model.SplitIncreamentalQuantity = string.IsNullOrWhiteSpace(SplitInstructionIdentifier) ? 0 : (Convert.ToInt64(SplitQuantity) - previousSplitQuantity);
             MemberTraderListFromMemberTraderName();
             model.IsGetParentInstruction = IsCopyParentInstruction;
             // A pending delete reason takes the place of the user's instruction text.

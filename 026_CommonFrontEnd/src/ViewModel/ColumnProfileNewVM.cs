@@ -25,7 +25,7 @@ namespace CommonFrontEnd.ViewModel
     /// </summary>
     public class ColumnProfileNewVM : INotifyPropertyChanged
     {
-        private enum cp
+        private enum ScreenIds
         {
             ScreenColumnOrder = 12,
             ScreenColumnWidthSplit = 5,
@@ -72,7 +72,7 @@ namespace CommonFrontEnd.ViewModel
         /// uses them as offsets inside each k-slot row it sends, so changing a value moves both the
         /// read and the write.
         /// </summary>
-        private enum cq
+        private enum ScreenColumnFields
         {
             Id = 0,
             UserId = 1,
@@ -92,7 +92,7 @@ namespace CommonFrontEnd.ViewModel
         }
 
         /// <summary>
-        /// Field layout ApplyStyleToGrid uses to read a width (index 3). This differs from cq,
+        /// Field layout ApplyStyleToGrid uses to read a width (index 3). This differs from ScreenColumnFields,
         /// where width is index 12, so pass a RecordHelper in this layout only.
         /// </summary>
         private enum ColumnsProfileFields
@@ -269,7 +269,7 @@ namespace CommonFrontEnd.ViewModel
         public void OnSave()
         {
             string lstrServerResponse = null;
-            if (mintScreenId == (int)cp.EditSimBookMessage || mintScreenId == ColConnexion || mintScreenId == (int)cp.Confirm || mintScreenId == (int)cp.PROFILE_USERSCREENOPTION || mintScreenId == (int)cp.PROFILE_USERSCREEN || mintScreenId == (int)cp.LoadScript || mintScreenId == (int)cp.LOADINCONNEXIONCALL || mintScreenId == (int)cp.CHRIS_ETRP)
+            if (mintScreenId == (int)ScreenIds.EditSimBookMessage || mintScreenId == ColConnexion || mintScreenId == (int)ScreenIds.Confirm || mintScreenId == (int)ScreenIds.PROFILE_USERSCREENOPTION || mintScreenId == (int)ScreenIds.PROFILE_USERSCREEN || mintScreenId == (int)ScreenIds.LoadScript || mintScreenId == (int)ScreenIds.LOADINCONNEXIONCALL || mintScreenId == (int)ScreenIds.CHRIS_ETRP)
             {
                 lstrServerResponse = null;
             }
@@ -313,14 +313,14 @@ namespace CommonFrontEnd.ViewModel
             // record wins for a duplicate id. The loop stops before the last record.
             for (int itr = 0; itr < mobjRecordHelper.getRecords().Length - 1; itr++)
             {
-                if (mobjRecordHelper.getField(itr, (int)cq.Is_Allowed) == IGRCommonStrings.ACTIVE || mobjRecordHelper.getField(itr, (int)cq.IsDefault) == IGRCommonStrings.DB_OPERATION_SELECT)
+                if (mobjRecordHelper.getField(itr, (int)ScreenColumnFields.Is_Allowed) == IGRCommonStrings.ACTIVE || mobjRecordHelper.getField(itr, (int)ScreenColumnFields.IsDefault) == IGRCommonStrings.DB_OPERATION_SELECT)
                 {
                     // int.Parse throws on an empty or non-numeric width, and that ends the save
                     // before anything is posted.
-                    if (int.Parse(mobjRecordHelper.getField(itr, (int)cq.Width)) != 0)
+                    if (int.Parse(mobjRecordHelper.getField(itr, (int)ScreenColumnFields.Width)) != 0)
                     {
-                        if (!htScreens.ContainsKey(mobjRecordHelper.getField(itr, (int)cq.ScreenFieldID)))
-                            htScreens.Add(mobjRecordHelper.getField(itr, (int)cq.ScreenFieldID), mobjRecordHelper.getField(itr, (int)cq.REMOVABLE));
+                        if (!htScreens.ContainsKey(mobjRecordHelper.getField(itr, (int)ScreenColumnFields.ScreenFieldID)))
+                            htScreens.Add(mobjRecordHelper.getField(itr, (int)ScreenColumnFields.ScreenFieldID), mobjRecordHelper.getField(itr, (int)ScreenColumnFields.REMOVABLE));
                     }
                 }
             }
@@ -366,12 +366,12 @@ namespace CommonFrontEnd.ViewModel
                     }
                     // These assignments run after the copy loop, so they replace any values copied
                     // from the loaded record.
-                    array1[i1 * k + (int)cq.UserId] = ULD.UserId.ToString();
-                    array1[i1 * k + (int)cq.ModeId] = BowConstants.BOWDef.ScreenConstants.MODE_THICK_CLIENT.ToString();
-                    array1[i1 * k + (int)cq.ScreenID] = mintScreenId.ToString();
-                    array1[i1 * k + (int)cq.Position] = i.ToString();
-                    array1[(i1 * k) + (int)cq.Width] = chkMarketData.Width0.ToString(); ;
-                    array1[(i1 * k) + (int)cq.ScreenFieldID] = chkMarketData.Id0.ToString();
+                    array1[i1 * k + (int)ScreenColumnFields.UserId] = ULD.UserId.ToString();
+                    array1[i1 * k + (int)ScreenColumnFields.ModeId] = BowConstants.BOWDef.ScreenConstants.MODE_THICK_CLIENT.ToString();
+                    array1[i1 * k + (int)ScreenColumnFields.ScreenID] = mintScreenId.ToString();
+                    array1[i1 * k + (int)ScreenColumnFields.Position] = i.ToString();
+                    array1[(i1 * k) + (int)ScreenColumnFields.Width] = chkMarketData.Width0.ToString(); ;
+                    array1[(i1 * k) + (int)ScreenColumnFields.ScreenFieldID] = chkMarketData.Id0.ToString();
                     i1++;
                 }
                 i++;
@@ -395,7 +395,7 @@ namespace CommonFrontEnd.ViewModel
 
                         if (arrScreenField != null)
                         {
-                            if (arrScreenField[(int)cq.IsDefault] == IGRCommonStrings.ACTIVE && AdditionalCheckForIsRemovable(arrScreenField[(int)cq.List]))
+                            if (arrScreenField[(int)ScreenColumnFields.IsDefault] == IGRCommonStrings.ACTIVE && AdditionalCheckForIsRemovable(arrScreenField[(int)ScreenColumnFields.List]))
                                 array1[(i1 * k) + j] = IGRCommonStrings.NULL;
                         }
                         else
@@ -403,8 +403,8 @@ namespace CommonFrontEnd.ViewModel
                     }
                     // This line and the two after it index arrScreenField directly, so they need a
                     // record whose ScreenFieldID matches the key.
-                    if (arrScreenField[(int)cq.IsDefault] == IGRCommonStrings.DB_OPERATION_SELECT)
-                        array1[(i1 * k) + (int)cq.Width] = IGRCommonStrings.ENTRY_TYPE_APPLICABLE;
+                    if (arrScreenField[(int)ScreenColumnFields.IsDefault] == IGRCommonStrings.DB_OPERATION_SELECT)
+                        array1[(i1 * k) + (int)ScreenColumnFields.Width] = IGRCommonStrings.ENTRY_TYPE_APPLICABLE;
 
                     index = 0;
                     array1[i1 * k + index] = arrScreenField[index];
@@ -448,7 +448,7 @@ namespace CommonFrontEnd.ViewModel
             {
                 for (i = 0; i < mobjRecordHelper.getRecords().Length - 1; i++)
                 {
-                    if (mobjRecordHelper.getField(i, (int)cq.ScreenFieldID) == pstrScreenFieldId)
+                    if (mobjRecordHelper.getField(i, (int)ScreenColumnFields.ScreenFieldID) == pstrScreenFieldId)
                     {
                         return (mobjRecordHelper.getRecord(i));
 
@@ -614,17 +614,17 @@ namespace CommonFrontEnd.ViewModel
                     for (i = 1; i <= lintNoOfRecords; i++)
                     {
                         ColumnProfileNewModel objColProfNewData = new ColumnProfileNewModel();
-                        objColProfNewData.List0 = mobjRecordHelper.getField(i, (int)cq.List); ;
-                        objColProfNewData.Id0 = mobjRecordHelper.getField(i, (int)cq.ScreenFieldID);
-                        objColProfNewData.Width0 = int.Parse(mobjRecordHelper.getField(i, (int)cq.Width));
+                        objColProfNewData.List0 = mobjRecordHelper.getField(i, (int)ScreenColumnFields.List); ;
+                        objColProfNewData.Id0 = mobjRecordHelper.getField(i, (int)ScreenColumnFields.ScreenFieldID);
+                        objColProfNewData.Width0 = int.Parse(mobjRecordHelper.getField(i, (int)ScreenColumnFields.Width));
 
 
                         // A column starts ticked only when it is allowed or default and also has a
                         // width above zero. A zero width means hidden.
-                        if (mobjRecordHelper.getField(i, (int)cq.Is_Allowed) == IGRCommonStrings.ACTIVE || mobjRecordHelper.getField(i, (int)cq.IsDefault) == IGRCommonStrings.DB_OPERATION_SELECT)
+                        if (mobjRecordHelper.getField(i, (int)ScreenColumnFields.Is_Allowed) == IGRCommonStrings.ACTIVE || mobjRecordHelper.getField(i, (int)ScreenColumnFields.IsDefault) == IGRCommonStrings.DB_OPERATION_SELECT)
                         {
 
-                            if (int.Parse(mobjRecordHelper.getField(i, (int)cq.Width)) > 0)
+                            if (int.Parse(mobjRecordHelper.getField(i, (int)ScreenColumnFields.Width)) > 0)
                                 objColProfNewData.IsAllow0 = true;
                             else
                                 objColProfNewData.IsAllow0 = false;

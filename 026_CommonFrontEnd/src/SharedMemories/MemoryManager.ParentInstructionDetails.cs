@@ -19,22 +19,22 @@ namespace CommonFrontEnd.SharedMemories
         {
             if (message != null)
             {
-                int num = message.NoOfRecords;
+                int recordCount = message.NoOfRecords;
                 int isOnlineUMS = message.IsOnlineUMS;
                 // The count is raised by the whole batch before any filtering. Skipped records are
                 // subtracted again inside the loop.
-                PersonalDownloadVM.GetInstance.ParentListCount += num;
+                PersonalDownloadVM.GetInstance.ParentListCount += recordCount;
                 if (MainWindowVM.GetInstance.ParentInstructionMemory == null)
                 {
                     MainWindowVM.GetInstance.ParentInstructionMemory = new Dictionary<int, ParentInstructionModel>();
                 }
-                int num2 = 0;
-                while (num2 < num)
+                int recordIndex = 0;
+                while (recordIndex < recordCount)
                 {
                     EInstitutePersonalDownloadParentInstruction place = new EInstitutePersonalDownloadParentInstruction();
                     // The new instance is replaced at once by the cast list entry. A list item of
                     // another type throws InvalidCastException.
-                    place = (EInstitutePersonalDownloadParentInstruction)message.ParentInstructionList[num2];
+                    place = (EInstitutePersonalDownloadParentInstruction)message.ParentInstructionList[recordIndex];
                     ParentInstructionModel parentInstructionModel = new ParentInstructionModel
                     {
                         ParentInstructionID = place.ParentInstructionID,
@@ -74,7 +74,7 @@ namespace CommonFrontEnd.SharedMemories
                     // Value is derived from Quantity and ConditionPrice, not from Price. Both were
                     // already converted to string or rounded above.
                     parentInstructionModel.Value = CommonFunctions.GetValueInWords(Convert.ToInt64(parentInstructionModel.Quantity), Convert.ToDecimal(parentInstructionModel.ConditionPrice));
-                    long num3 = 0L;
+                    long nseScripCode = 0L;
                     // Scrip codes are converted to int when looking up last traded prices. A code
                     // above int.MaxValue would overflow.
                     long scripCode = Convert.ToInt64(parentInstructionModel.ScripCode);
@@ -84,14 +84,14 @@ namespace CommonFrontEnd.SharedMemories
                     // exchange leaves both prices as empty strings.
                     if (exchangeFromScripcode.ToUpper() == b.wn.쌢싵())
                     {
-                        num3 = CommonFunctions.GetNSEScripCodeForZALVITROScripCode(scripCode).Item1;
+                        nseScripCode = CommonFunctions.GetNSEScripCodeForZALVITROScripCode(scripCode).Item1;
                         parentInstructionModel.ParentLTPBSE = CommonFunctions.GetLTPBSENSEBCast((int)scripCode);
-                        parentInstructionModel.ParentLTPNSE = CommonFunctions.GetLTPBSENSEBCast((int)num3);
+                        parentInstructionModel.ParentLTPNSE = CommonFunctions.GetLTPBSENSEBCast((int)nseScripCode);
                     }
                     else if (exchangeFromScripcode.ToUpper() == Exchange.NSE.ToString().ToUpper())
                     {
-                        num3 = scripCode;
-                        parentInstructionModel.ParentLTPNSE = CommonFunctions.GetLTPBSENSEBCast((int)num3);
+                        nseScripCode = scripCode;
+                        parentInstructionModel.ParentLTPNSE = CommonFunctions.GetLTPBSENSEBCast((int)nseScripCode);
                     }
                     else if (exchangeFromScripcode.ToUpper() == Exchange.ZALVITRO.ToString().ToUpper())
                     {
@@ -132,10 +132,10 @@ namespace CommonFrontEnd.SharedMemories
                         // DealerMemory keys pack member and trader as member * 10000 + trader. For
                         // example, member 12 with trader 34 gives 120034. This only holds while
                         // trader stays below 10000.
-                        int num4 = place.InstMember * 10000 + place.InstTrader;
-                        if (MainWindowVM.GetInstance.DealerMemory.ContainsKey(num4))
+                        int onBehalfDealerKey = place.InstMember * 10000 + place.InstTrader;
+                        if (MainWindowVM.GetInstance.DealerMemory.ContainsKey(onBehalfDealerKey))
                         {
-                            parentInstructionModel.OnBehalfDealer = MainWindowVM.GetInstance.DealerMemory[num4].DealerName;
+                            parentInstructionModel.OnBehalfDealer = MainWindowVM.GetInstance.DealerMemory[onBehalfDealerKey].DealerName;
                         }
                         // Creator member IDs below 50000 are resolved through TraderMemory with a
                         // multiplier of 100000. IDs of 50000 or more are resolved through
@@ -146,52 +146,52 @@ namespace CommonFrontEnd.SharedMemories
                             // For example, member 123 with trader 45 gives 12300045. Member IDs
                             // near 50000 give about 5,000,000,000, which goes beyond the range of
                             // int.
-                            int num5 = place.CreatedMemberBy * 100000 + place.CreatedTraderBy;
-                            if (MainWindowVM.GetInstance.TraderMemory.ContainsKey(num5))
+                            int creatorTraderKey = place.CreatedMemberBy * 100000 + place.CreatedTraderBy;
+                            if (MainWindowVM.GetInstance.TraderMemory.ContainsKey(creatorTraderKey))
                             {
-                                parentInstructionModel.DisplayCreatedMemberBy = MainWindowVM.GetInstance.TraderMemory[num5].ShortName;
-                                parentInstructionModel.DisplayCreatedTraderBy = MainWindowVM.GetInstance.TraderMemory[num5].DealerName;
+                                parentInstructionModel.DisplayCreatedMemberBy = MainWindowVM.GetInstance.TraderMemory[creatorTraderKey].ShortName;
+                                parentInstructionModel.DisplayCreatedTraderBy = MainWindowVM.GetInstance.TraderMemory[creatorTraderKey].DealerName;
                             }
                         }
                         else
                         {
                             // The same packing as the on-behalf dealer key. For example, member
                             // 50001 with trader 7 gives 500010007.
-                            int num6 = place.CreatedMemberBy * 10000 + place.CreatedTraderBy;
-                            if (MainWindowVM.GetInstance.DealerMemory.ContainsKey(num6))
+                            int creatorDealerKey = place.CreatedMemberBy * 10000 + place.CreatedTraderBy;
+                            if (MainWindowVM.GetInstance.DealerMemory.ContainsKey(creatorDealerKey))
                             {
-                                parentInstructionModel.DisplayCreatedMemberBy = MainWindowVM.GetInstance.DealerMemory[num6].ShortName;
-                                parentInstructionModel.DisplayCreatedTraderBy = MainWindowVM.GetInstance.DealerMemory[num6].DealerName;
+                                parentInstructionModel.DisplayCreatedMemberBy = MainWindowVM.GetInstance.DealerMemory[creatorDealerKey].ShortName;
+                                parentInstructionModel.DisplayCreatedTraderBy = MainWindowVM.GetInstance.DealerMemory[creatorDealerKey].DealerName;
                             }
                         }
                         // The updater is resolved by the same rule as the creator. The 50000 split
                         // and both multipliers must stay in step with the creator branch above.
                         if (place.UpdatedMemberBy < 50000)
                         {
-                            int num7 = place.UpdatedMemberBy * 100000 + place.UpdatedTraderBy;
-                            if (MainWindowVM.GetInstance.TraderMemory.ContainsKey(num7))
+                            int updaterTraderKey = place.UpdatedMemberBy * 100000 + place.UpdatedTraderBy;
+                            if (MainWindowVM.GetInstance.TraderMemory.ContainsKey(updaterTraderKey))
                             {
-                                parentInstructionModel.DisplayUpdatedMemberBy = MainWindowVM.GetInstance.TraderMemory[num7].ShortName;
-                                parentInstructionModel.DisplayUpdatedTraderBy = MainWindowVM.GetInstance.TraderMemory[num7].DealerName;
+                                parentInstructionModel.DisplayUpdatedMemberBy = MainWindowVM.GetInstance.TraderMemory[updaterTraderKey].ShortName;
+                                parentInstructionModel.DisplayUpdatedTraderBy = MainWindowVM.GetInstance.TraderMemory[updaterTraderKey].DealerName;
                             }
                         }
                         else
                         {
-                            int num8 = place.UpdatedMemberBy * 10000 + place.UpdatedTraderBy;
-                            if (MainWindowVM.GetInstance.DealerMemory.ContainsKey(num8))
+                            int updaterDealerKey = place.UpdatedMemberBy * 10000 + place.UpdatedTraderBy;
+                            if (MainWindowVM.GetInstance.DealerMemory.ContainsKey(updaterDealerKey))
                             {
-                                parentInstructionModel.DisplayUpdatedMemberBy = MainWindowVM.GetInstance.DealerMemory[num8].ShortName;
-                                parentInstructionModel.DisplayUpdatedTraderBy = MainWindowVM.GetInstance.DealerMemory[num8].DealerName;
+                                parentInstructionModel.DisplayUpdatedMemberBy = MainWindowVM.GetInstance.DealerMemory[updaterDealerKey].ShortName;
+                                parentInstructionModel.DisplayUpdatedTraderBy = MainWindowVM.GetInstance.DealerMemory[updaterDealerKey].DealerName;
                             }
                         }
                         if (place.FundManagerId > 0)
                         {
                             // The fund manager key uses the logged-in institution ID as the member
                             // part, not a field from the record.
-                            int num9 = SIngletonClass.GETInstance.InstId * 10000 + parentInstructionModel.FundManagerId;
-                            if (MainWindowVM.GetInstance.DealerMemory.ContainsKey(num9))
+                            int fundManagerKey = SIngletonClass.GETInstance.InstId * 10000 + parentInstructionModel.FundManagerId;
+                            if (MainWindowVM.GetInstance.DealerMemory.ContainsKey(fundManagerKey))
                             {
-                                parentInstructionModel.FundManagerName = MainWindowVM.GetInstance.DealerMemory[num9].DealerName;
+                                parentInstructionModel.FundManagerName = MainWindowVM.GetInstance.DealerMemory[fundManagerKey].DealerName;
                             }
                         }
                         // A new ID is stored and pushed to any open windows. An existing ID is
@@ -220,8 +220,8 @@ namespace CommonFrontEnd.SharedMemories
                                 {
                                     // This must run before line 190 overwrites the stored
                                     // Quantity, or the difference would always be zero.
-                                    long num10 = Convert.ToInt64(parentInstructionModel.Quantity) - Convert.ToInt64(parentInstructionModel2.Quantity);
-                                    parentInstructionModel2.PendingQuantity = (Convert.ToInt64(parentInstructionModel2.PendingQuantity) + num10).ToString();
+                                    long quantityChange = Convert.ToInt64(parentInstructionModel.Quantity) - Convert.ToInt64(parentInstructionModel2.Quantity);
+                                    parentInstructionModel2.PendingQuantity = (Convert.ToInt64(parentInstructionModel2.PendingQuantity) + quantityChange).ToString();
                                 }
                                 else
                                 {
@@ -259,7 +259,7 @@ namespace CommonFrontEnd.SharedMemories
                         CommonFunctions.UpdateParentStatusNew(parentInstructionModel.ParentInstructionID);
                         INSTAuthenticationProcessor.GeneratetLogMessage(parentInstructionModel, b.wn.싎쌉(), b.wn.싁싷());
                     }
-                    num2++;
+                    recordIndex++;
                 }
             }
         }
@@ -315,7 +315,7 @@ namespace CommonFrontEnd.SharedMemories
         {
             if (message != null)
             {
-                int num = message.NoOfRecords;
+                int recordCount = message.NoOfRecords;
                 if (global::슥.AllocationViewModel.MergedInstructions == null)
                 {
                     global::슥.AllocationViewModel.MergedInstructions = new Dictionary<string, ParentInstructionModel>();
@@ -324,7 +324,7 @@ namespace CommonFrontEnd.SharedMemories
                 {
                     SplitAllocationVM.SchemeWiseSplitMemory = new Dictionary<string, MainInstructionModel>();
                 }
-                for (int i = 0; i < num; i++)
+                for (int i = 0; i < recordCount; i++)
                 {
                     EInstitutePersonalDownloadParentInstructionAllocation place = new EInstitutePersonalDownloadParentInstructionAllocation();
                     place = (EInstitutePersonalDownloadParentInstructionAllocation)message.ParentAllocationList[i];

@@ -834,13 +834,13 @@ public sealed partial class MainWindowVM : BaseViewModel, INotifyPropertyChanged
 
 public static void Readlogfiles(string FilePath, string seperator)
     {
-        string text1 = Resources.Log1FolderName;
+        string logFolderName = Resources.Log1FolderName;
         DateTime today = CommonFunctions.GetDate();
         today = today.Date;
-        string text3 = text1 + today.ToString(Resources.DateFormat);
+        string dateFolderName = logFolderName + today.ToString(Resources.DateFormat);
         // Logs are read from a folder for today's date, which is created when absent, so a missing
         // file reaches the not-found message instead of a directory exception.
-        DirectoryInfo logDirectory = new DirectoryInfo(Path.Combine(Environment.CurrentDirectory, Resources.LogFolder) + text3
+        DirectoryInfo logDirectory = new DirectoryInfo(Path.Combine(Environment.CurrentDirectory, Resources.LogFolder) + dateFolderName
             + Path.DirectorySeparatorChar + CommonFunctions.GetDate().ToString(Resources.DayFolderFormat)
                             + Path.DirectorySeparatorChar);
         if (!Directory.Exists(logDirectory.ToString()))

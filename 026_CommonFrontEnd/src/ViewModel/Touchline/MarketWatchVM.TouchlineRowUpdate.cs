@@ -68,11 +68,11 @@ namespace CommonFrontEnd.ViewModel.Touchline
 				// must be taken before the writes below, because the trend blocks further down
 				// compare against them.
 				double buyQualtity10 = ObjTouchlineDataCollection[index].BuyQualtity10;
-				double? num = (!string.IsNullOrEmpty(ObjTouchlineDataCollection[index].BuyRate10)) ? new double?(Convert.ToDouble(ObjTouchlineDataCollection[index].BuyRate10)) : null;
+				double? bestBuyRate = (!string.IsNullOrEmpty(ObjTouchlineDataCollection[index].BuyRate10)) ? new double?(Convert.ToDouble(ObjTouchlineDataCollection[index].BuyRate10)) : null;
 				double sellQuantity = ObjTouchlineDataCollection[index].SellQuantity10;
-				double? num2 = (!string.IsNullOrEmpty(ObjTouchlineDataCollection[index].SellRate10)) ? new double?(Convert.ToDouble(ObjTouchlineDataCollection[index].SellRate10)) : null;
-				double? num3 = (!string.IsNullOrEmpty(ObjTouchlineDataCollection[index].LTP0)) ? new double?(Convert.ToDouble(ObjTouchlineDataCollection[index].LTP0)) : null;
-				double? num4 = (!string.IsNullOrEmpty(ObjTouchlineDataCollection[index].LTQ10)) ? new double?(Convert.ToDouble(ObjTouchlineDataCollection[index].LTQ10)) : null;
+				double? bestSellRate = (!string.IsNullOrEmpty(ObjTouchlineDataCollection[index].SellRate10)) ? new double?(Convert.ToDouble(ObjTouchlineDataCollection[index].SellRate10)) : null;
+				double? previousLtp = (!string.IsNullOrEmpty(ObjTouchlineDataCollection[index].LTP0)) ? new double?(Convert.ToDouble(ObjTouchlineDataCollection[index].LTP0)) : null;
+				double? previousLtq = (!string.IsNullOrEmpty(ObjTouchlineDataCollection[index].LTQ10)) ? new double?(Convert.ToDouble(ObjTouchlineDataCollection[index].LTQ10)) : null;
 				ObjTouchlineDataCollection[index].BuyQualtity10 = scripDetails.BuyQtyL;
 				// A rate is shown when there is quantity at it. Scrip codes above 10,000,000 also
 				// show a positive rate with no quantity. Anything else blanks the cell.
@@ -114,10 +114,10 @@ namespace CommonFrontEnd.ViewModel.Touchline
 				ObjTouchlineDataCollection[index].BRP = ((CommonFunctions.FormatPrice(scripDetails.BRP, DecimalPnt) != CW2.XA1B()) ? CommonFunctions.FormatPrice(scripDetails.BRP, DecimalPnt) : CW2.XA1D());
 				// The previous traded value is captured before it is overwritten. It stays 0 when
 				// the cell was blank.
-				double? num5 = new double?(0.0);
+				double? previousTradedValue = new double?(0.0);
 				if (ObjTouchlineDataCollection[index].TotTradedValL0 != CW2.XA1D())
 				{
-					num5 = new double?(Convert.ToDouble(ObjTouchlineDataCollection[index].TotTradedValL0));
+					previousTradedValue = new double?(Convert.ToDouble(ObjTouchlineDataCollection[index].TotTradedValL0));
 				}
 				// The 'C' and 'L' units are shown as scaled values with a unit label. Only the
 				// plain branch updates the traded-value trend. An equal value turns the flag off,
@@ -133,11 +133,11 @@ namespace CommonFrontEnd.ViewModel.Touchline
 				else
 				{
 					ObjTouchlineDataCollection[index].TotTradedValL0 = string.Format(CW2.XA13(), Math.Round(scripDetails.TrdValue, 2).ToString(CW2.XA49()));
-					if (ObjTouchlineDataCollection[index].TotTradedValL0 != CW2.XA1D() && Convert.ToDouble(ObjTouchlineDataCollection[index].TotTradedValL0) > num5)
+					if (ObjTouchlineDataCollection[index].TotTradedValL0 != CW2.XA1D() && Convert.ToDouble(ObjTouchlineDataCollection[index].TotTradedValL0) > previousTradedValue)
 					{
 						ObjTouchlineDataCollection[index].IsPreviousTotalTradeVal0 = true;
 					}
-					else if (ObjTouchlineDataCollection[index].TotTradedValL0 != CW2.XA1D() && Convert.ToDouble(ObjTouchlineDataCollection[index].TotTradedValL0) == num5)
+					else if (ObjTouchlineDataCollection[index].TotTradedValL0 != CW2.XA1D() && Convert.ToDouble(ObjTouchlineDataCollection[index].TotTradedValL0) == previousTradedValue)
 					{
 						ObjTouchlineDataCollection[index].IsPreviousTotalTradeVal0 = false;
 					}
@@ -359,9 +359,9 @@ namespace CommonFrontEnd.ViewModel.Touchline
 				}
 				// Previous totals are snapshotted before the overwrite. They are always non-null,
 				// because they come from plain doubles.
-				double? num6 = new double?(ObjTouchlineDataCollection[index].TotBuyQtyL0);
+				double? previousTotalBuyQty = new double?(ObjTouchlineDataCollection[index].TotBuyQtyL0);
 				ObjTouchlineDataCollection[index].TotBuyQtyL0 = scripDetails.totBuyQtyL;
-				double? num7 = new double?(ObjTouchlineDataCollection[index].TotSellQtyL0);
+				double? previousTotalSellQty = new double?(ObjTouchlineDataCollection[index].TotSellQtyL0);
 				ObjTouchlineDataCollection[index].TotSellQtyL0 = scripDetails.totSellQtyL;
 				ObjTouchlineDataCollection[index].WtAvgRateL = scripDetails.wtAvgRateL.ToString();
 				ObjTouchlineDataCollection[index].CtVolume0 = ((scripDetails.TrdVolume > 0.0) ? scripDetails.TrdVolume : 0.0);
@@ -369,49 +369,49 @@ namespace CommonFrontEnd.ViewModel.Touchline
 				// appended. For example, 123456 with unit 'C' becomes 1234.56, the separator and
 				// C.
 				ObjTouchlineDataCollection[index].CtValue = scripDetails.TrdValue / Math.Pow(10.0, 2.0) + CW2.XA1F() + scripDetails.Unit_c;
-				string text = CommonFunctions.GetSegmentID(ObjTouchlineDataCollection[index].Scriptcode0);
+				string scripSegment = CommonFunctions.GetSegmentID(ObjTouchlineDataCollection[index].Scriptcode0);
 				if (!string.IsNullOrEmpty(scripDetails.OI))
 				{
 					ObjTouchlineDataCollection[index].OIValue0 = scripDetails.OI;
 				}
-				string text2;
+				string dprText;
 				if (DecimalPnt == 2)
 				{
 					// The DPR value is scaled down by 10,000,000. The format string follows the
 					// decimal places of the scrip.
-					text2 = string.Format(CW2.XA51(), Convert.ToDouble(CommonFunctions.GetDPR(ObjTouchlineDataCollection[index].Scriptcode0, Exchange.ZALVITRO.ToString(), text)) / 10000000.0);
+					dprText = string.Format(CW2.XA51(), Convert.ToDouble(CommonFunctions.GetDPR(ObjTouchlineDataCollection[index].Scriptcode0, Exchange.ZALVITRO.ToString(), scripSegment)) / 10000000.0);
 				}
 				else
 				{
-					text2 = string.Format(CW2.XA36(), Convert.ToDouble(CommonFunctions.GetDPR(ObjTouchlineDataCollection[index].Scriptcode0, Exchange.ZALVITRO.ToString(), text)) / 10000000.0);
+					dprText = string.Format(CW2.XA36(), Convert.ToDouble(CommonFunctions.GetDPR(ObjTouchlineDataCollection[index].Scriptcode0, Exchange.ZALVITRO.ToString(), scripSegment)) / 10000000.0);
 				}
 				// Equity and debt segments never show a DPR.
-				if (text == ConstantMessages.Equity || text == ConstantMessages.Debt)
+				if (scripSegment == ConstantMessages.Equity || scripSegment == ConstantMessages.Debt)
 				{
-					text2 = string.Empty;
+					dprText = string.Empty;
 				}
-				string text3 = string.Empty;
+				string strikePriceText = string.Empty;
 				if (DecimalPnt == 2)
 				{
-					string strikePrice = CommonFunctions.GetStrikePrice((long)ObjTouchlineDataCollection[index].Scriptcode0, CW2.XA57(), text);
-					if (!string.IsNullOrEmpty(strikePrice) && CommonFunctions.GetStrikePrice((long)ObjTouchlineDataCollection[index].Scriptcode0, CW2.XA57(), text) != CW2.XA1D())
+					string strikePrice = CommonFunctions.GetStrikePrice((long)ObjTouchlineDataCollection[index].Scriptcode0, CW2.XA57(), scripSegment);
+					if (!string.IsNullOrEmpty(strikePrice) && CommonFunctions.GetStrikePrice((long)ObjTouchlineDataCollection[index].Scriptcode0, CW2.XA57(), scripSegment) != CW2.XA1D())
 					{
 						// The strike is stored as an integer in the smallest unit. For example,
 						// 250000 with two decimals becomes 2500.00.
-						text3 = string.Format(CW2.XA51(), Convert.ToDouble(CommonFunctions.GetStrikePrice((long)ObjTouchlineDataCollection[index].Scriptcode0, CW2.XA57(), text)) / Math.Pow(10.0, DecimalPnt));
+						strikePriceText = string.Format(CW2.XA51(), Convert.ToDouble(CommonFunctions.GetStrikePrice((long)ObjTouchlineDataCollection[index].Scriptcode0, CW2.XA57(), scripSegment)) / Math.Pow(10.0, DecimalPnt));
 					}
 				}
 				else
 				{
-					string strikePrice2 = CommonFunctions.GetStrikePrice((long)ObjTouchlineDataCollection[index].Scriptcode0, CW2.XA57(), text);
-					if (!string.IsNullOrEmpty(strikePrice2) && CommonFunctions.GetStrikePrice((long)ObjTouchlineDataCollection[index].Scriptcode0, CW2.XA57(), text) != CW2.XA1D())
+					string strikePrice2 = CommonFunctions.GetStrikePrice((long)ObjTouchlineDataCollection[index].Scriptcode0, CW2.XA57(), scripSegment);
+					if (!string.IsNullOrEmpty(strikePrice2) && CommonFunctions.GetStrikePrice((long)ObjTouchlineDataCollection[index].Scriptcode0, CW2.XA57(), scripSegment) != CW2.XA1D())
 					{
-						text3 = string.Format(CW2.XA36(), Convert.ToDouble(CommonFunctions.GetStrikePrice((long)ObjTouchlineDataCollection[index].Scriptcode0, CW2.XA57(), text)) / Math.Pow(10.0, DecimalPnt));
+						strikePriceText = string.Format(CW2.XA36(), Convert.ToDouble(CommonFunctions.GetStrikePrice((long)ObjTouchlineDataCollection[index].Scriptcode0, CW2.XA57(), scripSegment)) / Math.Pow(10.0, DecimalPnt));
 					}
 				}
-				if (text3 != CW2.XA1D())
+				if (strikePriceText != CW2.XA1D())
 				{
-					ObjTouchlineDataCollection[index].StrikePriceL0 = text3;
+					ObjTouchlineDataCollection[index].StrikePriceL0 = strikePriceText;
 				}
 				ObjTouchlineDataCollection[index].NoOfTrds0 = scripDetails.NoOfTrades;
 				double num8 = (ObjTouchlineDataCollection[index].LTP0 != CW2.XA1D()) ? Convert.ToDouble(ObjTouchlineDataCollection[index].LTP0) : 0.0;
@@ -462,20 +462,20 @@ namespace CommonFrontEnd.ViewModel.Touchline
 				}
 				if (ObjTouchlineDataCollection[index].BuyRate10 != CW2.XA1D())
 				{
-					if (num.HasValue)
+					if (bestBuyRate.HasValue)
 					{
-						double num11 = Convert.ToDouble(ObjTouchlineDataCollection[index].BuyRate10);
-						if (num.GetValueOrDefault() < num11)
+						double currentBuyRate = Convert.ToDouble(ObjTouchlineDataCollection[index].BuyRate10);
+						if (bestBuyRate.GetValueOrDefault() < currentBuyRate)
 						{
 							ObjTouchlineDataCollection[index].IsPrevBuyRate10 = true;
 							ObjTouchlineDataCollection[index].ForegroundBuyRate = CW2.XA39();
 						}
-						else if (num.GetValueOrDefault() > num11)
+						else if (bestBuyRate.GetValueOrDefault() > currentBuyRate)
 						{
 							ObjTouchlineDataCollection[index].IsPrevBuyRate10 = false;
 							ObjTouchlineDataCollection[index].ForegroundBuyRate = CW2.XA44();
 						}
-						else if (num.GetValueOrDefault() == num11)
+						else if (bestBuyRate.GetValueOrDefault() == currentBuyRate)
 						{
 							ObjTouchlineDataCollection[index].ForegroundBuyRate = CW2.XA44();
 							if (IsMktColumnSort)
@@ -546,20 +546,20 @@ namespace CommonFrontEnd.ViewModel.Touchline
 				}
 				if (ObjTouchlineDataCollection[index].SellRate10 != CW2.XA1D())
 				{
-					if (num2.HasValue)
+					if (bestSellRate.HasValue)
 					{
-						double num18 = Convert.ToDouble(ObjTouchlineDataCollection[index].SellRate10);
-						if (num2.GetValueOrDefault() < num18)
+						double currentSellRate = Convert.ToDouble(ObjTouchlineDataCollection[index].SellRate10);
+						if (bestSellRate.GetValueOrDefault() < currentSellRate)
 						{
 							ObjTouchlineDataCollection[index].IsPrevSellRate10 = true;
 							ObjTouchlineDataCollection[index].ForegroundSellR = CW2.XA39();
 						}
-						else if (num2.GetValueOrDefault() > num18)
+						else if (bestSellRate.GetValueOrDefault() > currentSellRate)
 						{
 							ObjTouchlineDataCollection[index].IsPrevSellRate10 = false;
 							ObjTouchlineDataCollection[index].ForegroundSellR = CW2.XA44();
 						}
-						else if (num2.GetValueOrDefault() == num18)
+						else if (bestSellRate.GetValueOrDefault() == currentSellRate)
 						{
 							ObjTouchlineDataCollection[index].ForegroundSellR = CW2.XA44();
 							if (IsMktColumnSort)
@@ -592,32 +592,32 @@ namespace CommonFrontEnd.ViewModel.Touchline
 				}
 				// The volume is only replaced when the new one is positive. A zero update keeps
 				// the old figure and reads as unchanged.
-				double? num23 = new double?(0.0);
+				double? previousTotalTradedQty = new double?(0.0);
 				if (ObjTouchlineDataCollection[index].TTQL0 != CW2.XA1D())
 				{
-					num23 = new double?(Convert.ToDouble(ObjTouchlineDataCollection[index].TTQL0));
+					previousTotalTradedQty = new double?(Convert.ToDouble(ObjTouchlineDataCollection[index].TTQL0));
 				}
 				if (scripDetails.TrdVolume > 0.0)
 				{
 					ObjTouchlineDataCollection[index].TTQL0 = scripDetails.TrdVolume.ToString();
 				}
-				if (ObjTouchlineDataCollection[index].TTQL0 != CW2.XA1D() && Convert.ToDouble(ObjTouchlineDataCollection[index].TTQL0) > num23)
+				if (ObjTouchlineDataCollection[index].TTQL0 != CW2.XA1D() && Convert.ToDouble(ObjTouchlineDataCollection[index].TTQL0) > previousTotalTradedQty)
 				{
 					ObjTouchlineDataCollection[index].IsPreviousTotalTradeQty0 = true;
 				}
-				else if (ObjTouchlineDataCollection[index].TTQL0 != CW2.XA1D() && Convert.ToDouble(ObjTouchlineDataCollection[index].TTQL0) == num23)
+				else if (ObjTouchlineDataCollection[index].TTQL0 != CW2.XA1D() && Convert.ToDouble(ObjTouchlineDataCollection[index].TTQL0) == previousTotalTradedQty)
 				{
 					ObjTouchlineDataCollection[index].IsPreviousTotalTradeQty0 = false;
 				}
-				// The last traded quantity is overwritten here. The comparison uses num4, which
+				// The last traded quantity is overwritten here. The comparison uses previousLtq, which
 				// was captured at the start of the call.
 				touchlineRows[index].LTQ10 = scripDetails.lastTradeQtyL.ToString();
 				if (ObjTouchlineDataCollection[index].LTQ10 != CW2.XA1D())
 				{
-					if (num4.HasValue)
+					if (previousLtq.HasValue)
 					{
 						double num24 = Convert.ToDouble(ObjTouchlineDataCollection[index].LTQ10);
-						num16 = num4;
+						num16 = previousLtq;
 						double? num25 = num16;
 						if (num24 > num25.GetValueOrDefault() && num25.HasValue)
 						{
@@ -627,7 +627,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
 						else
 						{
 							double num26 = Convert.ToDouble(ObjTouchlineDataCollection[index].LTQ10);
-							num16 = num4;
+							num16 = previousLtq;
 							double? num27 = num16;
 							if (num26 < num27.GetValueOrDefault() && num27.HasValue)
 							{
@@ -668,15 +668,15 @@ namespace CommonFrontEnd.ViewModel.Touchline
 				}
 				if (ObjTouchlineDataCollection[index].TotBuyQtyL0 != 0.0)
 				{
-					if (num6.HasValue)
+					if (previousTotalBuyQty.HasValue)
 					{
 						double num28 = ObjTouchlineDataCollection[index].TotBuyQtyL0;
-						if (num28 > num6.GetValueOrDefault())
+						if (num28 > previousTotalBuyQty.GetValueOrDefault())
 						{
 							ObjTouchlineDataCollection[index].ForegroundTotBuyQtyL1 = CW2.XA39();
 							ObjTouchlineDataCollection[index].IsPrevTotBuyQtyL10 = true;
 						}
-						else if (num28 < num6.GetValueOrDefault())
+						else if (num28 < previousTotalBuyQty.GetValueOrDefault())
 						{
 							ObjTouchlineDataCollection[index].IsPrevTotBuyQtyL10 = false;
 							ObjTouchlineDataCollection[index].ForegroundTotBuyQtyL1 = CW2.XA44();
@@ -714,15 +714,15 @@ namespace CommonFrontEnd.ViewModel.Touchline
 				}
 				if (ObjTouchlineDataCollection[index].TotSellQtyL0 != 0.0)
 				{
-					if (num7.HasValue)
+					if (previousTotalSellQty.HasValue)
 					{
 						double num30 = ObjTouchlineDataCollection[index].TotSellQtyL0;
-						if (num30 > num7.GetValueOrDefault())
+						if (num30 > previousTotalSellQty.GetValueOrDefault())
 						{
 							ObjTouchlineDataCollection[index].ForegroundTotSellQtyL1 = CW2.XA39();
 							ObjTouchlineDataCollection[index].IsPrevTotSellQtyL10 = true;
 						}
-						else if (num30 < num7.GetValueOrDefault())
+						else if (num30 < previousTotalSellQty.GetValueOrDefault())
 						{
 							ObjTouchlineDataCollection[index].IsPrevTotSellQtyL10 = false;
 							ObjTouchlineDataCollection[index].ForegroundTotSellQtyL1 = CW2.XA44();
@@ -758,19 +758,19 @@ namespace CommonFrontEnd.ViewModel.Touchline
 						ObjTouchlineDataCollection[index].IsPrevTotSellQtyL10 = null;
 					}
 				}
-				double? num31 = new double?(0.0);
+				double? previousAverageTradePrice = new double?(0.0);
 				if (ObjTouchlineDataCollection[index].AvgTrdPr0 != CW2.XA1D())
 				{
-					num31 = new double?(Convert.ToDouble(ObjTouchlineDataCollection[index].AvgTrdPr0));
+					previousAverageTradePrice = new double?(Convert.ToDouble(ObjTouchlineDataCollection[index].AvgTrdPr0));
 				}
 				// A new average of zero takes the neutral branch and clears the marker.
 				ObjTouchlineDataCollection[index].AvgTrdPr0 = scripDetails.wtAvgRateL.ToString(CW2.XA49());
 				if (ObjTouchlineDataCollection[index].AvgTrdPr0 != CW2.XA1D() && Convert.ToDouble(ObjTouchlineDataCollection[index].AvgTrdPr0) != 0.0)
 				{
-					if (num31.HasValue)
+					if (previousAverageTradePrice.HasValue)
 					{
 						double num32 = Convert.ToDouble(ObjTouchlineDataCollection[index].AvgTrdPr0);
-						num16 = num31;
+						num16 = previousAverageTradePrice;
 						double? num33 = num16;
 						if (num32 > num33.GetValueOrDefault() && num33.HasValue)
 						{
@@ -780,7 +780,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
 						else
 						{
 							double num34 = Convert.ToDouble(ObjTouchlineDataCollection[index].AvgTrdPr0);
-							num16 = num31;
+							num16 = previousAverageTradePrice;
 							double? num35 = num16;
 							if (num34 < num35.GetValueOrDefault() && num35.HasValue)
 							{
@@ -821,10 +821,10 @@ namespace CommonFrontEnd.ViewModel.Touchline
 				}
 				if (ObjTouchlineDataCollection[index].LTP0 != CW2.XA1D())
 				{
-					if (num3.HasValue)
+					if (previousLtp.HasValue)
 					{
 						double num36 = Convert.ToDouble(ObjTouchlineDataCollection[index].LTP0);
-						num16 = num3;
+						num16 = previousLtp;
 						double? num37 = num16;
 						if (num36 > num37.GetValueOrDefault() && num37.HasValue)
 						{
@@ -834,7 +834,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
 						else
 						{
 							double num38 = Convert.ToDouble(ObjTouchlineDataCollection[index].LTP0);
-							num16 = num3;
+							num16 = previousLtp;
 							double? num39 = num16;
 							if (num38 < num39.GetValueOrDefault() && num39.HasValue)
 							{
@@ -916,8 +916,8 @@ namespace CommonFrontEnd.ViewModel.Touchline
 				// spread are not refreshed for those rows.
 				if (SharedMemories.MasterSharedMemory.objMasterCommodityDictBaseZALVITRO != null && SharedMemories.MasterSharedMemory.objMasterCommodityDictBaseZALVITRO.ContainsKey(scripCode))
 				{
-					string text4 = string.Empty;
-					string text5 = string.Empty;
+					string tenderStartDate = string.Empty;
+					string tenderEndDate = string.Empty;
 					if (string.IsNullOrEmpty(SharedMemories.MasterSharedMemory.objMasterCommodityDictBaseZALVITRO[scripCode].TenderStart) || string.IsNullOrEmpty(SharedMemories.MasterSharedMemory.objMasterCommodityDictBaseZALVITRO[scripCode].TenderEnd))
 					{
 						ObjTouchlineDataCollection[index].TenderPeriod0 = CW2.XA3F();
@@ -928,25 +928,25 @@ namespace CommonFrontEnd.ViewModel.Touchline
 						ObjTouchlineDataCollection[index].TenderPeriod0 = CW2.XA24();
 						return;
 					}
-					text4 = Convert.ToDateTime(SharedMemories.MasterSharedMemory.objMasterCommodityDictBaseZALVITRO[scripCode].TenderStart).ToString(CW2.XA5B());
-					string text6 = Convert.ToDateTime(SessionClock.GETInstance.TodaysDateTime).ToString(CW2.XA5B());
-					text5 = Convert.ToDateTime(SharedMemories.MasterSharedMemory.objMasterCommodityDictBaseZALVITRO[scripCode].TenderEnd).ToString(CW2.XA5B());
+					tenderStartDate = Convert.ToDateTime(SharedMemories.MasterSharedMemory.objMasterCommodityDictBaseZALVITRO[scripCode].TenderStart).ToString(CW2.XA5B());
+					string sessionDate = Convert.ToDateTime(SessionClock.GETInstance.TodaysDateTime).ToString(CW2.XA5B());
+					tenderEndDate = Convert.ToDateTime(SharedMemories.MasterSharedMemory.objMasterCommodityDictBaseZALVITRO[scripCode].TenderEnd).ToString(CW2.XA5B());
 					// Only return codes 0, 1, 2 and 5 from CompareDate count as passing. The
 					// session date must pass against the tender start, and the tender end must
 					// pass against the session date.
-					int num40 = CommonFunctions.CompareDate(text6, text4);
-					int num41 = CommonFunctions.CompareDate(text5, text6);
-					int num42 = 0;
-					int num43 = 0;
-					if (num40 == 0 || num40 == 1 || num40 == 2 || num40 == 5)
+					int startComparison = CommonFunctions.CompareDate(sessionDate, tenderStartDate);
+					int endComparison = CommonFunctions.CompareDate(tenderEndDate, sessionDate);
+					int startPassed = 0;
+					int endPassed = 0;
+					if (startComparison == 0 || startComparison == 1 || startComparison == 2 || startComparison == 5)
 					{
-						num42 = 1;
+						startPassed = 1;
 					}
-					if (num41 == 0 || num41 == 1 || num41 == 2 || num41 == 5)
+					if (endComparison == 0 || endComparison == 1 || endComparison == 2 || endComparison == 5)
 					{
-						num43 = 1;
+						endPassed = 1;
 					}
-					if (num42 == 1 && num43 == 1)
+					if (startPassed == 1 && endPassed == 1)
 					{
 						ObjTouchlineDataCollection[index].TenderPeriod0 = CW2.XA5C();
 					}
@@ -1076,21 +1076,21 @@ namespace CommonFrontEnd.ViewModel.Touchline
 				{
 					ObjTouchlineDataCollection[index].SLBYIELD0 = scripDetails.slbYeild.ToString();
 				}
-				// The spread uses the bid and ask just written to the row (num, num2 are reloaded
+				// The spread uses the bid and ask just written to the row (bestBuyRate, bestSellRate are reloaded
 				// here). Both must be present and non-zero. For example,
 				// 101.50 minus 101.25 gives 0.25. The previous spread is parsed before the cell is
 				// rewritten, so the up or down flag compares old against new.
-				num = (!string.IsNullOrEmpty(ObjTouchlineDataCollection[index].BuyRate10)) ? new double?(Convert.ToDouble(ObjTouchlineDataCollection[index].BuyRate10)) : null;
-				num2 = (!string.IsNullOrEmpty(ObjTouchlineDataCollection[index].SellRate10)) ? new double?(Convert.ToDouble(ObjTouchlineDataCollection[index].SellRate10)) : null;
-				if (num.HasValue && num2.HasValue && num.GetValueOrDefault() != 0.0 && num2.GetValueOrDefault() != 0.0)
+				bestBuyRate = (!string.IsNullOrEmpty(ObjTouchlineDataCollection[index].BuyRate10)) ? new double?(Convert.ToDouble(ObjTouchlineDataCollection[index].BuyRate10)) : null;
+				bestSellRate = (!string.IsNullOrEmpty(ObjTouchlineDataCollection[index].SellRate10)) ? new double?(Convert.ToDouble(ObjTouchlineDataCollection[index].SellRate10)) : null;
+				if (bestBuyRate.HasValue && bestSellRate.HasValue && bestBuyRate.GetValueOrDefault() != 0.0 && bestSellRate.GetValueOrDefault() != 0.0)
 				{
 					double result15 = 0.0;
 					if (!string.IsNullOrEmpty(ObjTouchlineDataCollection[index].Spread0))
 					{
 						double.TryParse(ObjTouchlineDataCollection[index].Spread0, out result15);
 					}
-					double? num44 = num2 - num;
-					ObjTouchlineDataCollection[index].Spread0 = num44.HasValue ? num44.GetValueOrDefault().ToString(CW2.XA49()) : null;
+					double? spread = bestSellRate - bestBuyRate;
+					ObjTouchlineDataCollection[index].Spread0 = spread.HasValue ? spread.GetValueOrDefault().ToString(CW2.XA49()) : null;
 					double result16 = 0.0;
 					if (!string.IsNullOrEmpty(ObjTouchlineDataCollection[index].Spread0))
 					{

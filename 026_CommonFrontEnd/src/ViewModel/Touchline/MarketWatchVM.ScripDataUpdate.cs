@@ -1030,15 +1030,15 @@ namespace CommonFrontEnd.ViewModel.Touchline
                         toDate = Convert.ToDateTime(MasterSharedMemory.objMasterCommodityDictBaseZALVITRO[scriptcode].TenderEnd).ToString("dd/MM/yyyy");
                         int inrange1 = CommonFunctions.CompareDate(todayDate, fromDate);
                         int inrange2 = CommonFunctions.CompareDate(toDate, todayDate);
-                        int flag1 = 0;
-                        int flag2 = 0;
+                        int startPassed = 0;
+                        int endPassed = 0;
 
                         switch (inrange1)
                         {
                             case 0:
                             case 1:
                             case 2:
-                            case 5: flag1 = 1; break;
+                            case 5: startPassed = 1; break;
                         }
 
                         switch (inrange2)
@@ -1046,9 +1046,9 @@ namespace CommonFrontEnd.ViewModel.Touchline
                             case 0:
                             case 1:
                             case 2:
-                            case 5: flag2 = 1; break;
+                            case 5: endPassed = 1; break;
                         }
-                        if (flag1 == 1 && flag2 == 1)
+                        if (startPassed == 1 && endPassed == 1)
                             ObjTouchlineDataCollection[counter].TenderPeriod0 = "TENDER";
                         else
                             ObjTouchlineDataCollection[counter].TenderPeriod0 = "Avoid Tender";

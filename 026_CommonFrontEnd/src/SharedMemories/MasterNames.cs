@@ -50,7 +50,6 @@ namespace CommonFrontEnd.SharedMemories
         public string BestHub { get; set; }
         /// <summary>The complex instrument type of the contract; no commodity master file carries it.</summary>
         public int ComplexInstrumentType { get; set; }
-        public long 싲싾싌 => StrikePrice;
     }
 
     internal static class IndustrySegmentName

@@ -149,7 +149,7 @@ namespace CommonFrontEnd.ViewModel.Order
                                         ScripIDSelected = MasterSharedMemory.objMasterCommodityDictBaseZALVITRO.Values.Where(item => item.ScripSegment == ScripSelectedSegment
                                     && item.ComplexInstrumentType == 10
                                     && item.Expiry == expiryDate
-                                    && item.싲싾싌 == strikePrice
+                                    && item.StrikePrice == strikePrice
                                     ).Select(item => item.ScripDesc).FirstOrDefault();
                                     }
                                     else

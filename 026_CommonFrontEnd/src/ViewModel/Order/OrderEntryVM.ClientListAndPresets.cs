@@ -576,7 +576,7 @@ namespace CommonFrontEnd.ViewModel.Order
         /// <summary>
         /// function handles the order entry validations and called once chkclick event is fired.
         /// </summary>
-        private void 쌢()
+        private void RefreshOrderEntry()
         {
             // The refresh flag is cleared only on the success path. It stays set after either
             // error branch.

@@ -424,7 +424,7 @@ namespace CommonFrontEnd.ViewModel.Order
 
         private void ExecuteSLMarketSubmitButton(object parameter) => this.SLMarketSubmitButton_Click();
 
-        private void ExecuteRefreshBtnClick(object parameter) => this.쌢();
+        private void ExecuteRefreshBtnClick(object parameter) => this.RefreshOrderEntry();
 
         private void ExecuteMarketSubmitButton(object parameter) => this.MarketSubmitButton_Click();
 

@@ -119,7 +119,7 @@ namespace CommonFrontEnd.ViewModel.Order
                             // wins among several matches depends on the dictionary's enumeration
                             // order.
                             foreach (var tokenScripMapping in MasterSharedMemory.objMasterDerivativeDictBaseZALVITRO.Values.Cast<DerivativeMasterBase>().Where(filter.MatchesComplexContract)
-                                 .Select(mq.싟싯실.SelectDerivative1))
+                                 .Select(QueryLambdas.Instance.SelectDerivative1))
                             {
                                 // Weekly contracts are skipped unless the weekly-series checkbox
                                 // is ticked.
@@ -140,7 +140,7 @@ namespace CommonFrontEnd.ViewModel.Order
                             filter.StrikePrice = Convert.ToInt64(optPrice * 100).ToString();
 
                             foreach (var tokenScripMapping in MasterSharedMemory.objMasterDerivativeDictBaseZALVITRO.Values.Cast<DerivativeMasterBase>().Where(filter.MatchesOption)
-                                 .Select(mq.싟싯실.SelectDerivative2))
+                                 .Select(QueryLambdas.Instance.SelectDerivative2))
                             {
                                 if (!WeeklySeriesChk && tokenScripMapping.ContractType == weeklyContractType) continue;
                                 if (SelectedSeriesType == b.wn.쌢싓() && tokenScripMapping.ComplexInstrumentType == complexInstrumentType) continue;
@@ -156,7 +156,7 @@ namespace CommonFrontEnd.ViewModel.Order
                             // Futures are matched without a strike, so the entered strike is left
                             // unscaled here.
                             foreach (var tokenScripMapping in MasterSharedMemory.objMasterDerivativeDictBaseZALVITRO.Values.Cast<DerivativeMasterBase>().Where(filter.MatchesFuture)
-                                 .Select(mq.싟싯실.SelectDerivative3))
+                                 .Select(QueryLambdas.Instance.SelectDerivative3))
                             {
                                 if (!WeeklySeriesChk && tokenScripMapping.ContractType == weeklyContractType) continue;
                                 if (SelectedSeriesType == b.wn.쌢싓() && tokenScripMapping.ComplexInstrumentType == complexInstrumentType) continue;
@@ -230,7 +230,7 @@ namespace CommonFrontEnd.ViewModel.Order
                             filter.StrikePrice = Convert.ToInt64(optPrice * 10000).ToString();
 
                             foreach (var tokenScripMapping in MasterSharedMemory.objMasterCurrencyDictBaseZALVITRO.Values.Cast<CurrencyMasterBase>().Where(filter.MatchesComplexContract)
-                                 .Select(mq.싟싯실.SelectCurrency1))
+                                 .Select(QueryLambdas.Instance.SelectCurrency1))
                             {
                                 if (!WeeklySeriesChk && tokenScripMapping.ContractType == weeklyContractType) continue;
                                 if (SelectedSeriesType == b.wn.쌢싓() && tokenScripMapping.ComplexInstrumentType == complexInstrumentType) continue;
@@ -246,7 +246,7 @@ namespace CommonFrontEnd.ViewModel.Order
                             filter.StrikePrice = Convert.ToInt64(optPrice * 10000).ToString();
 
                             foreach (var tokenScripMapping in MasterSharedMemory.objMasterCurrencyDictBaseZALVITRO.Values.Cast<CurrencyMasterBase>().Where(filter.MatchesOption)
-                                 .Select(mq.싟싯실.SelectCurrency2))
+                                 .Select(QueryLambdas.Instance.SelectCurrency2))
                             {
                                 if (!WeeklySeriesChk && tokenScripMapping.ContractType == weeklyContractType) continue;
                                 if (SelectedSeriesType == b.wn.쌢싓() && tokenScripMapping.ComplexInstrumentType == complexInstrumentType) continue;
@@ -261,7 +261,7 @@ namespace CommonFrontEnd.ViewModel.Order
                         else if (IntrTypeSelected == CommonFrontEnd.Common.Enumerations.Order.CurrInstrumentType.Future.ToString())
                         {
                             foreach (var tokenScripMapping in MasterSharedMemory.objMasterCurrencyDictBaseZALVITRO.Values.Cast<CurrencyMasterBase>().Where(filter.MatchesFuture)
-                                 .Select(mq.싟싯실.SelectCurrency3))
+                                 .Select(QueryLambdas.Instance.SelectCurrency3))
                             {
                                 if (!WeeklySeriesChk && tokenScripMapping.ContractType == weeklyContractType) continue;
                                 if (SelectedSeriesType == b.wn.쌢싓() && tokenScripMapping.ComplexInstrumentType == complexInstrumentType) continue;
@@ -322,7 +322,7 @@ namespace CommonFrontEnd.ViewModel.Order
                             // ContractTokenNum, so this loop cannot share code with the other
                             // segments.
                             foreach (var tokenScripMapping in MasterSharedMemory.objMasterCommodityDictBaseZALVITRO.Values.Cast<ZALVITROCommodityMasterBaseCO>().Where(filter.MatchesOption)
-                                 .Select(mq.싟싯실.SelectCommodity1))
+                                 .Select(QueryLambdas.Instance.SelectCommodity1))
                             {
                                 if (SelectedSeriesType == b.wn.쌢싓() && tokenScripMapping.ComplexInstrumentType == complexInstrumentType) continue;
                                 if (SelectedSeriesType == b.wn.시슭() && tokenScripMapping.ComplexInstrumentType != complexInstrumentType) continue;
@@ -335,7 +335,7 @@ namespace CommonFrontEnd.ViewModel.Order
                         else if (IntrTypeSelected == CommonFrontEnd.Common.Enumerations.Order.ZALVITROCommodityInstrumentType.Future.ToString())
                         {
                             foreach (var tokenScripMapping in MasterSharedMemory.objMasterCommodityDictBaseZALVITRO.Values.Cast<ZALVITROCommodityMasterBaseCO>().Where(filter.MatchesFuture)
-                                  .Select(mq.싟싯실.SelectCommodity2))
+                                  .Select(QueryLambdas.Instance.SelectCommodity2))
                             {
                                 if (SelectedSeriesType == b.wn.쌢싓() && tokenScripMapping.ComplexInstrumentType == complexInstrumentType) continue;
                                 if (SelectedSeriesType == b.wn.시슭() && tokenScripMapping.ComplexInstrumentType != complexInstrumentType) continue;

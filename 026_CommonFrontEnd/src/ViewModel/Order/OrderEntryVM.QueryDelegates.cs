@@ -19,7 +19,7 @@ namespace CommonFrontEnd.ViewModel.Order
     internal partial class OrderEntryVM : BaseViewModel
     {
         [Serializable]
-        private sealed partial class mq
+        private sealed partial class QueryLambdas
         {
             /// <summary>
             /// Static delegate slots follow, one per projection or predicate used in LINQ queries
@@ -85,7 +85,7 @@ namespace CommonFrontEnd.ViewModel.Order
             /// fields start out null, so every delegate must be assigned from this instance before
             /// it is invoked. Calling an unassigned field throws NullReferenceException.
             /// </summary>
-            public static readonly mq 싟싯실 = new mq();
+            public static readonly QueryLambdas Instance = new QueryLambdas();
 
             public static Func<ScripMasterBase, bool> 싟싯싺;
 

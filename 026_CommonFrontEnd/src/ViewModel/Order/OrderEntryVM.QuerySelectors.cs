@@ -14,7 +14,7 @@ namespace CommonFrontEnd.ViewModel.Order
 {
     internal partial class OrderEntryVM : BaseViewModel
     {
-        private sealed partial class mq
+        private sealed partial class QueryLambdas
         {
             internal ScripDetails SelectScripDetails1(KeyValuePair<int, ScripDetails> entry) => entry.Value;
 

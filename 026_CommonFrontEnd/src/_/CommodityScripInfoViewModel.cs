@@ -14,7 +14,7 @@ using CommonFrontEnd.Model;
 
 namespace 슥
 {
-    internal class 싗 : INotifyPropertyChanged
+    internal class CommodityScripInfoViewModel : INotifyPropertyChanged
     {
         #region Variables
         /// <summary>
@@ -83,7 +83,7 @@ namespace 슥
         private static ScripInfo3 objScripInfo;
         private RelayCommand _myLocationChanged;
         private RelayCommand _closeOnEscape;
-        private static 싗 _instance;
+        private static CommodityScripInfoViewModel _instance;
         #endregion
         #region Properties 
         public string ProductType
@@ -684,7 +684,7 @@ namespace 슥
         /// objScripInfo is looked up before the master is loaded; if no ScripInfo3 window is open
         /// yet it stays null until CloseWindow looks it up again.
         /// </summary>
-        public 싗()
+        public CommodityScripInfoViewModel()
         {
             objScripInfo = System.Windows.Application.Current.Windows.OfType<ScripInfo3>().FirstOrDefault();
             objDataAccessLayer = new DataAccessLayer();
@@ -1049,13 +1049,13 @@ namespace 슥
         /// Lazily creates one shared instance. The null check is not locked, so it relies on being
         /// called from the UI thread.
         /// </summary>
-        public static 싗 GetInstance
+        public static CommodityScripInfoViewModel GetInstance
         {
             get
             {
                 if (_instance == null)
                 {
-                    _instance = new 싗();
+                    _instance = new CommodityScripInfoViewModel();
                 }
                 return _instance;
             }

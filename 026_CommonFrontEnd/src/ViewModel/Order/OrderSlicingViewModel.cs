@@ -4394,7 +4394,7 @@ namespace CommonFrontEnd.ViewModel.Order
         /// </summary>
         private bool ValidDetails()
         {
-            bool flag = true;
+            bool isValid = true;
 
             if (OrderSliceScripCode == "NA")
             {
@@ -4437,8 +4437,8 @@ namespace CommonFrontEnd.ViewModel.Order
             if (IsInstituteInstruction && SelectedInstructionIdentifier == null)
             {
                 ErrorMessage = "Please Select the Instruction Identifier !";
-                flag = false;
-                return flag;
+                isValid = false;
+                return isValid;
             }
 
             string priceErrorMessage = string.Empty, priceOutputMessage = string.Empty;
@@ -4449,8 +4449,8 @@ namespace CommonFrontEnd.ViewModel.Order
 
             if (priceErrorMessage == Errors.MSG_030)
             {
-                flag = false;
-                return flag;
+                isValid = false;
+                return isValid;
             }
 
             string quantityErrorMessage = string.Empty, quantityOutputMessage = string.Empty;
@@ -4459,9 +4459,9 @@ namespace CommonFrontEnd.ViewModel.Order
                 Validations.ValidateQuantity1(OrderSliceScripCode, Quantity, ref quantityErrorMessage, ref quantityOutputMessage);
                 if (!string.IsNullOrEmpty(quantityErrorMessage))
                 {
-                    flag = false;
+                    isValid = false;
                     ErrorMessage = quantityErrorMessage + " for Quantity";
-                    return flag;
+                    return isValid;
                 }
             }
 
@@ -4471,9 +4471,9 @@ namespace CommonFrontEnd.ViewModel.Order
                 Validations.ValidateValueForOrderSlicing(OrderSliceScripCode, Value, ref valueErrorMessage, ref valueOutputMessage, 'R');
                 if (!string.IsNullOrEmpty(valueErrorMessage))
                 {
-                    flag = false;
+                    isValid = false;
                     ErrorMessage = valueErrorMessage;
-                    return flag;
+                    return isValid;
                 }
             }
 
@@ -4483,9 +4483,9 @@ namespace CommonFrontEnd.ViewModel.Order
                 Validations.ValidateMarketProtectionPercentageUI(OrderSliceScripCode, MarketProtection, ref marketProtectionErrorMessage, ref marketProtectionOutputMessage);
                 if (!string.IsNullOrEmpty(marketProtectionErrorMessage))
                 {
-                    flag = false;
+                    isValid = false;
                     ErrorMessage = marketProtectionErrorMessage;
-                    return flag;
+                    return isValid;
                 }
             }
 
@@ -4495,9 +4495,9 @@ namespace CommonFrontEnd.ViewModel.Order
                 Validations.ValidateQuantity1(OrderSliceScripCode, SliceQuantity.ToString(), ref sliceQuantityErrorMessage, ref sliceQuantityOutputMessage);
                 if (!string.IsNullOrEmpty(sliceQuantityErrorMessage))
                 {
-                    flag = false;
+                    isValid = false;
                     ErrorMessage = sliceQuantityErrorMessage;
-                    return flag;
+                    return isValid;
                 }
             }
 
@@ -4520,97 +4520,97 @@ namespace CommonFrontEnd.ViewModel.Order
             if (string.IsNullOrWhiteSpace(ScripCodeId))
             {
                 ErrorMessage = "Please Enter the Valid ScripCode";
-                flag = false;
+                isValid = false;
                 orderSlicingView?.tbScripId.Focus();
-                return flag;
+                return isValid;
             }
             else if (!scripIdValidated)
             {
                 ErrorMessage = supressError ? Errors.MSG_287 : "Please Enter the ScripCode in " + SelectedSegment.ToString();
-                flag = false;
+                isValid = false;
                 orderSlicingView?.tbScripId.Focus();
-                return flag;
+                return isValid;
             }
             else if (string.IsNullOrWhiteSpace(LastTradedPrice))
             {
                 ErrorMessage = "Please enter the price";
-                flag = false;
+                isValid = false;
                 orderSlicingView?.tbPrice.Focus();
-                return flag;
+                return isValid;
             }
             else if (!string.IsNullOrWhiteSpace(LastTradedPrice) && !string.IsNullOrWhiteSpace(MaximumQuantityPerSlice) && Convert.ToInt64(MaximumQuantityPerSlice) == 0)
             {
                 ErrorMessage = "Price Entered is very high, Maximum Quantity per Slice is 0";
-                flag = false;
+                isValid = false;
                 orderSlicingView?.tbPrice.Focus();
-                return flag;
+                return isValid;
             }
             else if (!string.IsNullOrWhiteSpace(priceErrorMessage))
             {
                 ErrorMessage = priceErrorMessage;
-                flag = false;
+                isValid = false;
                 orderSlicingView?.tbPrice.Focus();
-                return flag;
+                return isValid;
             }
             else if (!(!string.IsNullOrWhiteSpace(Quantity) && Convert.ToInt32(Quantity) > 0) || !string.IsNullOrWhiteSpace(Value) && Convert.ToDecimal(Value) <= decimal.Zero)
             {
                 ErrorMessage = IsQuantity ? "Please Enter Quantity" : "Please Enter Value to check the Quantity";
-                flag = false;
+                isValid = false;
                 orderSlicingView?.tbInput.Focus();
-                return flag;
+                return isValid;
             }
             else if (!IsQuantity && string.IsNullOrWhiteSpace(Value))
             {
                 ErrorMessage = "Please Enter Value";
-                flag = false;
+                isValid = false;
                 orderSlicingView?.tbInput.Focus();
-                return flag;
+                return isValid;
             }
             else if (string.IsNullOrWhiteSpace(ClientCodeId))
             {
                 ErrorMessage = "Please Enter ClientID";
-                flag = false;
+                isValid = false;
                 orderSlicingView?.tbClientId.Focus();
-                return flag;
+                return isValid;
             }
             else if (!isCPCodeValid)
             {
-                flag = false;
-                return flag;
+                isValid = false;
+                return isValid;
             }
             else if (MarketLot == null)
             {
                 ErrorMessage = "Market Lot is not available for the Scrip";
-                flag = false;
-                return flag;
+                isValid = false;
+                return isValid;
             }
             else if (CustomDisclosedQuantity == null)
             {
                 ErrorMessage = "Please Enter Disclosed Quantity";
-                flag = false;
+                isValid = false;
                 orderSlicingView?.tbDisclosedQuantity.Focus();
-                return flag;
+                return isValid;
             }
             else if (CustomDisclosedQuantity <= 0)
             {
                 ErrorMessage = "Disclosed quantity cannot be 0";
-                flag = false;
+                isValid = false;
                 orderSlicingView?.tbDisclosedQuantity.Focus();
-                return flag;
+                return isValid;
             }
             else if (!(CustomDisclosedQuantity >= 10 && CustomDisclosedQuantity <= 100))
             {
                 ErrorMessage = "Enter Values between 10-100 Only.";
-                flag = false;
+                isValid = false;
                 orderSlicingView?.tbDisclosedQuantity.Focus();
-                return flag;
+                return isValid;
             }
             else if (SelectedOrderType == Common.Enumerations.OrderPriceType.Market && string.IsNullOrWhiteSpace(MarketProtection))
             {
                 ErrorMessage = "Please Enter Market Protection";
-                flag = false;
+                isValid = false;
                 orderSlicingView?.tbMarketProtection.Focus();
-                return flag;
+                return isValid;
             }
 
             if (!string.IsNullOrWhiteSpace(DurationInSeconds))
@@ -4619,18 +4619,18 @@ namespace CommonFrontEnd.ViewModel.Order
                 if (duration == 0)
                 {
                     ErrorMessage = "Duration cannot be 0";
-                    flag = false;
+                    isValid = false;
                     orderSlicingView?.tbDuration.Focus();
-                    return flag;
+                    return isValid;
                 }
 
                 // 59940 seconds is 999 minutes.
                 if (Convert.ToInt32(DurationInSeconds) > 59940)
                 {
                     ErrorMessage = "Duration cannot exceed 59940 seconds";
-                    flag = false;
+                    isValid = false;
                     orderSlicingView?.tbDuration.Focus();
-                    return flag;
+                    return isValid;
                 }
             }
             else
@@ -4638,9 +4638,9 @@ namespace CommonFrontEnd.ViewModel.Order
                 if (string.IsNullOrWhiteSpace(DurationInSeconds) && IsTimeBasedTimer)
                 {
                     ErrorMessage = "Please Enter Duration";
-                    flag = false;
+                    isValid = false;
                     orderSlicingView?.tbDuration.Focus();
-                    return flag;
+                    return isValid;
                 }
 
                 if (!string.IsNullOrWhiteSpace(IntervalInSeconds))
@@ -4649,18 +4649,18 @@ namespace CommonFrontEnd.ViewModel.Order
                     if (interval == 0)
                     {
                         ErrorMessage = "Interval cannot be 0";
-                        flag = false;
+                        isValid = false;
                         orderSlicingView?.tbInterval.Focus();
-                        return flag;
+                        return isValid;
                     }
 
                     // The interval is allowed from 1 to 3600 seconds, and max volume from 1 to 50.
                     if (interval < 0 || interval > 3600)
                     {
                         ErrorMessage = "Interval should be between 1 and 3600 seconds";
-                        flag = false;
+                        isValid = false;
                         orderSlicingView?.tbInterval.Focus();
-                        return flag;
+                        return isValid;
                     }
                 }
                 else if (!string.IsNullOrWhiteSpace(MaxVolume))
@@ -4669,17 +4669,17 @@ namespace CommonFrontEnd.ViewModel.Order
                     if (volume == 0)
                     {
                         ErrorMessage = "Max Volume cannot be 0";
-                        flag = false;
+                        isValid = false;
                         orderSlicingView?.tbMaxVolume.Focus();
-                        return flag;
+                        return isValid;
                     }
 
                     if (volume < 0 || volume > 50)
                     {
                         ErrorMessage = "Max Volume should be between 1 and 50";
-                        flag = false;
+                        isValid = false;
                         orderSlicingView?.tbMaxVolume.Focus();
-                        return flag;
+                        return isValid;
                     }
                 }
             }
@@ -4689,33 +4689,33 @@ namespace CommonFrontEnd.ViewModel.Order
                 if (IsSlicing && string.IsNullOrEmpty(SliceCount))
                 {
                     ErrorMessage = "Please Enter Slice Count";
-                    flag = false;
+                    isValid = false;
                     orderSlicingView?.tbSliceCount.Focus();
-                    return flag;
+                    return isValid;
                 }
 
                 if (IsSlicing && !string.IsNullOrWhiteSpace(SliceCount) && Convert.ToInt32(SliceCount) <= 0)
                 {
                     ErrorMessage = "Please Enter Valid Quantity";
-                    flag = false;
+                    isValid = false;
                     orderSlicingView?.tbSliceCount.Focus();
-                    return flag;
+                    return isValid;
                 }
 
                 if (IsSlicing && !string.IsNullOrWhiteSpace(MinimumNumberOfSlices) && !string.IsNullOrWhiteSpace(SliceCount) && Convert.ToInt32(SliceCount) < Convert.ToInt32(MinimumNumberOfSlices))
                 {
                     ErrorMessage = "Slice Count is Less than the Minimum Number of Slices";
-                    flag = false;
+                    isValid = false;
                     orderSlicingView?.tbSliceCount.Focus();
-                    return flag;
+                    return isValid;
                 }
 
                 if (IsSlicing && !string.IsNullOrWhiteSpace(SliceCount) && !string.IsNullOrWhiteSpace(MaximumNumberOfSlices) && Convert.ToInt32(SliceCount) > Convert.ToInt32(MaximumNumberOfSlices))
                 {
                     ErrorMessage = "Slice Count Exceeds the Maximum Number of Slices";
-                    flag = false;
+                    isValid = false;
                     orderSlicingView?.tbSliceCount.Focus();
-                    return flag;
+                    return isValid;
                 }
             }
             else if (!IsAuto && !IsManualSlice)
@@ -4723,34 +4723,34 @@ namespace CommonFrontEnd.ViewModel.Order
                 if (string.IsNullOrEmpty(SliceQuantity))
                 {
                     ErrorMessage = "Please Enter Slice Quantity";
-                    flag = false;
+                    isValid = false;
                     orderSlicingView?.tbSliceQuantity.Focus();
-                    return flag;
+                    return isValid;
                 }
 
                 if (!string.IsNullOrWhiteSpace(SliceQuantity) && !string.IsNullOrWhiteSpace(MaximumQuantityPerSlice) && Convert.ToInt32(SliceQuantity) > Convert.ToInt64(MaximumQuantityPerSlice))
                 {
                     ErrorMessage = "Slice Quantity should be with in " + MaximumQuantityPerSlice;
-                    flag = false;
+                    isValid = false;
                     orderSlicingView?.tbSliceQuantity.Focus();
-                    return flag;
+                    return isValid;
                 }
 
                 if (!string.IsNullOrWhiteSpace(Quantity) && !string.IsNullOrWhiteSpace(SliceQuantity) && Convert.ToInt32(SliceQuantity) > Convert.ToInt32(Quantity))
                 {
                     ErrorMessage = "Slice Quantity cannot be greater than the Quantity";
-                    flag = false;
+                    isValid = false;
                     orderSlicingView?.tbSliceQuantity.Focus();
-                    return flag;
+                    return isValid;
                 }
 
                 // More than 9999 slices at the typed slice quantity is refused.
                 if (maxSliceOrderPerc > 9999)
                 {
                     ErrorMessage = "Entered Quantity exceeding for 9999" + " Increase Quantity";
-                    flag = false;
+                    isValid = false;
                     orderSlicingView?.tbSliceQuantity.Focus();
-                    return flag;
+                    return isValid;
                 }
             }
 
@@ -4759,8 +4759,8 @@ namespace CommonFrontEnd.ViewModel.Order
                 if (Convert.ToInt64(Quantity) > Convert.ToInt64(MainWindowVM.GetInstance.InstructionMemory[(int)SelectedInstructionIdentifier].PendingQuantity))
                 {
                     ErrorMessage = "Sliced Quantity can be greater than instruction Pending Quantity";
-                    flag = false;
-                    return flag;
+                    isValid = false;
+                    return isValid;
                 }
             }
 
@@ -4771,8 +4771,8 @@ namespace CommonFrontEnd.ViewModel.Order
                 if (SliceValidation != string.Empty)
                 {
                     ErrorMessage = "Client ID " + SliceValidation + " Macth with " + SelectedSegment + " CTCL ID";
-                    flag = false;
-                    return flag;
+                    isValid = false;
+                    return isValid;
                 }
             }
 
@@ -4780,9 +4780,9 @@ namespace CommonFrontEnd.ViewModel.Order
             // message.
             if (string.IsNullOrEmpty(MinimumNumberOfSlices) || string.IsNullOrEmpty(MaximumNumberOfSlices))
             {
-                flag = false;
+                isValid = false;
                 orderSlicingView?.tbPrice.Focus();
-                return flag;
+                return isValid;
             }
 
             if (IsTimeBasedTimer && !string.IsNullOrEmpty(IntervalInSeconds) && IsAuto)
@@ -4790,48 +4790,48 @@ namespace CommonFrontEnd.ViewModel.Order
                 if (Convert.ToInt32(IntervalInSeconds) < 20)
                 {
                     ErrorMessage = "Duration should be greater than Interval";
-                    flag = false;
-                    return flag;
+                    isValid = false;
+                    return isValid;
                 }
 
                 if (Convert.ToInt32(getPossibleNumberOfSlicesInterval) > 9999)
                 {
                     ErrorMessage = "Possible number of Slices exceeds the Maximum number of Slices";
-                    flag = false;
-                    return flag;
+                    isValid = false;
+                    return isValid;
                 }
 
                 if (Convert.ToInt32(getPossibleNumberOfSlicesInterval) > Convert.ToInt32(Quantity))
                 {
                     ErrorMessage = "Possible number of Slices exceeds the Entered Quantity";
-                    flag = false;
-                    return flag;
+                    isValid = false;
+                    return isValid;
                 }
 
                 if (Convert.ToInt32(getPossibleNumberOfSlicesInterval) < Convert.ToInt32(MinimumNumberOfSlices))
                 {
                     ErrorMessage = "Possible number of Slices is less than the Minimum number of Slices";
-                    flag = false;
-                    return flag;
+                    isValid = false;
+                    return isValid;
                 }
 
                 if (Convert.ToInt32(getPossibleNumberOfSlicesInterval) > Convert.ToInt32(MaximumNumberOfSlices))
                 {
                     ErrorMessage = "Possible number of Slices exceeds the Maximum number of Slices";
-                    flag = false;
-                    return flag;
+                    isValid = false;
+                    return isValid;
                 }
             }
 
             if (IsTimeBasedTimer && !IsAuto && !string.IsNullOrEmpty(IntervalInSeconds))
             {
                 ErrorMessage = "Interval cannot be used with Manual slicing";
-                flag = false;
-                return flag;
+                isValid = false;
+                return isValid;
             }
 
             NotifyPropertyChanged("ErrorMessage");
-            return flag;
+            return isValid;
         }
 
         /// <summary>

@@ -590,7 +590,7 @@ namespace CommonFrontEnd.Common
         /// </summary>
         public static bool VaildateQtyAdditional(string scode, string revqty, string qty, string OrderType, ref string ErrorMessage, ref string MessageCategory)
         {
-            bool flag = true;
+            bool isValid = true;
             long stockcode = 0;
             long.TryParse(scode, out stockcode);
 
@@ -606,7 +606,7 @@ namespace CommonFrontEnd.Common
                         {
                             ErrorMessage = MessageResource.getRevQtyNotEqual();
                             MessageCategory = MessageResource.getQtyAddCategory();
-                            flag = false;
+                            isValid = false;
                         }
                     }
                 }
@@ -615,7 +615,7 @@ namespace CommonFrontEnd.Common
             {
                 ExceptionUtility.LogError(ex, -1, DateTime.Now);
             }
-            return flag;
+            return isValid;
         }
 
         /// <summary>
@@ -849,8 +849,8 @@ namespace CommonFrontEnd.Common
         /// </summary>
         public static bool ValidateISIN(string ISIN, ref string ErrorMessage, ref string MessageCategory)
         {
-            bool flag = true;
-            bool flag1 = false;
+            bool isValid = true;
+            bool isinFound = false;
             if (!string.IsNullOrEmpty(ISIN))
             {
                 if (CommonFrontEnd.SharedMemories.MasterSharedMemory.objMastertxtDictBaseZALVITRO != null && CommonFrontEnd.SharedMemories.MasterSharedMemory.objMastertxtDictBaseZALVITRO.Count > 0)
@@ -861,12 +861,12 @@ namespace CommonFrontEnd.Common
                     {
                         if (objBaseScrip.IsinCode == ISIN)
                         {
-                            flag1 = true;
+                            isinFound = true;
                             break;
                         }
 
                     }
-                    if (!flag1)
+                    if (!isinFound)
                     {
                         // The second master is not null-checked. Only the first master's presence
                         // gates this search.
@@ -874,17 +874,17 @@ namespace CommonFrontEnd.Common
                         {
                             if (objBaseScrip1.ISIN == ISIN)
                             {
-                                flag1 = true;
+                                isinFound = true;
                                 break;
                             }
                         }
                     }
-                    if (!flag1)
+                    if (!isinFound)
                     {
                         ErrorMessage = MessageResource.getInValidISIN();
 
                         MessageCategory = MessageResource.getQtyCategory();
-                        flag = false;
+                        isValid = false;
                     }
                 }
 
@@ -894,9 +894,9 @@ namespace CommonFrontEnd.Common
                 ErrorMessage = MessageResource.getisin();
 
                 MessageCategory = MessageResource.getQtyCategory();
-                flag = false;
+                isValid = false;
             }
-            return flag;
+            return isValid;
         }
 
         /// <summary>

@@ -282,14 +282,14 @@ namespace CommonFrontEnd.ViewModel.Order
                 errorMessage = string.Empty;
                 // The CP code check can rewrite clientType and cpcode through ref. Everything
                 // after it, including ModelCreation, uses the rewritten values.
-                bool flag = CommonFrontEnd.Common.Validations.ValidateCPCode1(Convert.ToString(doscode), ref clientType, LangMgr.GetInstance.objOrderType(), ref cpcode, ref errorMessage, ref messageCategory, LangMgr.GetInstance.objCPIsCompulsory());
+                bool isCpCodeValid = CommonFrontEnd.Common.Validations.ValidateCPCode1(Convert.ToString(doscode), ref clientType, LangMgr.GetInstance.objOrderType(), ref cpcode, ref errorMessage, ref messageCategory, LangMgr.GetInstance.objCPIsCompulsory());
                 if (errorMessage != string.Empty)
                 {
                     // An "institution not available" message never shows an error. The returned
                     // flag alone decides whether to go on or to stop quietly.
                     if (errorMessage.StartsWith(LangMgr.GetInstance.objInstNotAvailable()))
                     {
-                        if (flag)
+                        if (isCpCodeValid)
                         {
                             ErrorMsg = string.Empty;
                         }
@@ -545,8 +545,8 @@ namespace CommonFrontEnd.ViewModel.Order
                 // The reply text comes back on the model after the send. Market protection is
                 // reloaded from the shared order details, so the screen shows the value that was
                 // actually used.
-                bool flag1 = ValidateReqResponseOrder(objOrderModel);
-                if (flag1)
+                bool isRequestValid = ValidateReqResponseOrder(objOrderModel);
+                if (isRequestValid)
                 {
                     CommonFrontEnd.Processor.Order.OrderRequestProcessor objReq = new CommonFrontEnd.Processor.Order.OrderRequestProcessor(new CommonFrontEnd.Processor.Order.AddOrder());
                     if (objOrderModel.IsBOWOrder)

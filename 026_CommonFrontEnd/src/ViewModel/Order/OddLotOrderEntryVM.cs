@@ -548,9 +548,9 @@ namespace CommonFrontEnd.ViewModel.Order
                 // which sets SelectedScripId, whose setter calls back with flag 1; the recursion
                 // stops only because each side returns early once the other already matches the
                 // master entry. A non-numeric code makes Convert.ToInt32 throw here.
-                int alotsize = Convert.ToInt32(this.SelectedScripCode);
+                int scripCode = Convert.ToInt32(this.SelectedScripCode);
                 int flag = 0;
-                this.ChangeScripName(alotsize, flag);
+                this.ChangeScripName(scripCode, flag);
                 // The grab lists are cleared only when the code differs from the one last stored
                 // in UtilityOrderDetails, so re-selecting the same instrument keeps the grabbed
                 // buy and sell orders visible.
@@ -619,10 +619,10 @@ namespace CommonFrontEnd.ViewModel.Order
                 // Looks up the master key whose entry has this symbol; when none matches,
                 // FirstOrDefault gives 0, no entry is found in ChangeScripName and nothing else
                 // changes.
-                int alotsize = Convert.ToInt32(MasterSharedMemory.objMastertxtDictBaseZALVITRO.Where(y => y.Value.ScripId == this.SelectedScripId).Select(x => x.Key).FirstOrDefault());
+                int scripCode = Convert.ToInt32(MasterSharedMemory.objMastertxtDictBaseZALVITRO.Where(y => y.Value.ScripId == this.SelectedScripId).Select(x => x.Key).FirstOrDefault());
                 int flag = 1;
 
-                this.ChangeScripName(alotsize, flag);
+                this.ChangeScripName(scripCode, flag);
             }
         }
 
@@ -1480,58 +1480,57 @@ namespace CommonFrontEnd.ViewModel.Order
         /// <summary>
         /// Changes the name of the scrip.
         /// </summary>
-        /// <param name="aLotSize">Size of a lot.</param>
+        /// <param name="scripCode">The scrip code, the master dictionary's key.</param>
         /// <param name="flag">The flag.</param>
-        public void ChangeScripName(int aLotSize, int flag)
+        public void ChangeScripName(int scripCode, int flag)
         {
-            // The master dictionary is keyed by scrip code, so the parameter named aLotSize is
-            // used here as a scrip code key, not as a lot size. Flag 1 means the symbol changed
+            // The master dictionary is keyed by scrip code. Flag 1 means the symbol changed
             // and the code must follow; flag 0 means the code changed and the symbol must follow.
-            if (MasterSharedMemory.objMastertxtDictBaseZALVITRO.ContainsKey(aLotSize))
+            if (MasterSharedMemory.objMastertxtDictBaseZALVITRO.ContainsKey(scripCode))
             {
                 if (flag == 1)
                 {
                     // Returning when the code already matches is what ends the mutual update
                     // between SelectedScripCode and SelectedScripId; without it the two setters
                     // would call each other without end.
-                    if (this.SelectedScripCode == MasterSharedMemory.objMastertxtDictBaseZALVITRO[aLotSize].ScripCode.ToString())
+                    if (this.SelectedScripCode == MasterSharedMemory.objMastertxtDictBaseZALVITRO[scripCode].ScripCode.ToString())
                     {
                         this.ClearValues();
                         return;
                     }
                     // Setting SelectedScripCode here re-enters this method with flag 0 through the
                     // setter before the lines below run.
-                    this.SelectedScripCode = MasterSharedMemory.objMastertxtDictBaseZALVITRO[aLotSize].ScripCode.ToString();
+                    this.SelectedScripCode = MasterSharedMemory.objMastertxtDictBaseZALVITRO[scripCode].ScripCode.ToString();
                     this.ScripNameOddLot = MasterSharedMemory.objMastertxtDictBaseZALVITRO[Convert.ToInt64(this.SelectedScripCode)].ScripName;
                     this.CheckScripNameTxtReadOnlyOrNot();
                     // Keeps the grab screen on the same instrument; the check avoids pushing an
                     // unchanged value back to it.
-                    if (GrabOddLotOrderEntryVM.GetInsatance.SelectedScripCode == MasterSharedMemory.objMastertxtDictBaseZALVITRO[aLotSize].ScripCode.ToString())
+                    if (GrabOddLotOrderEntryVM.GetInsatance.SelectedScripCode == MasterSharedMemory.objMastertxtDictBaseZALVITRO[scripCode].ScripCode.ToString())
                     {
                         this.ClearValues();
                         return;
                     }
-                    GrabOddLotOrderEntryVM.GetInsatance.SelectedScripCode = MasterSharedMemory.objMastertxtDictBaseZALVITRO[aLotSize].ScripCode.ToString();
+                    GrabOddLotOrderEntryVM.GetInsatance.SelectedScripCode = MasterSharedMemory.objMastertxtDictBaseZALVITRO[scripCode].ScripCode.ToString();
                 }
 
                 if (flag == 0)
                 {
-                    if (this.SelectedScripId == MasterSharedMemory.objMastertxtDictBaseZALVITRO[aLotSize].ScripId.ToString())
+                    if (this.SelectedScripId == MasterSharedMemory.objMastertxtDictBaseZALVITRO[scripCode].ScripId.ToString())
                     {
                         this.ClearValues();
                         return;
                     }
 
-                    this.SelectedScripId = MasterSharedMemory.objMastertxtDictBaseZALVITRO[aLotSize].ScripId.ToString();
+                    this.SelectedScripId = MasterSharedMemory.objMastertxtDictBaseZALVITRO[scripCode].ScripId.ToString();
                     this.ScripNameOddLot = MasterSharedMemory.objMastertxtDictBaseZALVITRO[Convert.ToInt64(this.SelectedScripCode)].ScripName;
                     this.CheckScripNameTxtReadOnlyOrNot();
-                    if (GrabOddLotOrderEntryVM.GetInsatance.ScripSymSelected == MasterSharedMemory.objMastertxtDictBaseZALVITRO[aLotSize].ScripId.ToString())
+                    if (GrabOddLotOrderEntryVM.GetInsatance.ScripSymSelected == MasterSharedMemory.objMastertxtDictBaseZALVITRO[scripCode].ScripId.ToString())
                     {
                         this.ClearValues();
                         return;
                     }
 
-                    GrabOddLotOrderEntryVM.GetInsatance.ScripSymSelected = MasterSharedMemory.objMastertxtDictBaseZALVITRO[aLotSize].ScripId.ToString();
+                    GrabOddLotOrderEntryVM.GetInsatance.ScripSymSelected = MasterSharedMemory.objMastertxtDictBaseZALVITRO[scripCode].ScripId.ToString();
                 }
                 // Every path that finds the instrument ends in ClearValues, so changing the
                 // instrument always wipes quantity, rate, order id and, unless the short client id

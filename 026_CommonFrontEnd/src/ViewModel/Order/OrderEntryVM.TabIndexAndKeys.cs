@@ -20,15 +20,15 @@ namespace CommonFrontEnd.ViewModel.Order
 		{
 			if (parameter != null)
 			{
-				string text = Convert.ToString(parameter);
-				if (text == b.wn.슯싫() || text == b.wn.쌆슨())
+				string key = Convert.ToString(parameter);
+				if (key == b.wn.슯싫() || key == b.wn.쌆슨())
 				{
 					IsSellRadioButtonFocus = true;
 					IsBuyRadioButtonFocus = false;
 					SellChecked = true;
 					BuyWindow.Execute(b.wn.슮싿());
 				}
-				else if (text == b.wn.슯십() || text == b.wn.쌆쌕())
+				else if (key == b.wn.슯십() || key == b.wn.쌆쌕())
 				{
 					IsSellRadioButtonFocus = false;
 					IsBuyRadioButtonFocus = true;
@@ -46,15 +46,15 @@ namespace CommonFrontEnd.ViewModel.Order
 		{
 			if (parameter != null)
 			{
-				string text = Convert.ToString(parameter);
-				if (text == b.wn.슯싫() || text == b.wn.쌆슨())
+				string key = Convert.ToString(parameter);
+				if (key == b.wn.슯싫() || key == b.wn.쌆슨())
 				{
 					IsBuyRadioButtonFocus = false;
 					IsSellRadioButtonFocus = true;
 					SellChecked = true;
 					BuyWindow.Execute(b.wn.슮싿());
 				}
-				else if (text == b.wn.슯십() || text == b.wn.쌆쌕())
+				else if (key == b.wn.슯십() || key == b.wn.쌆쌕())
 				{
 					IsSellRadioButtonFocus = false;
 					IsBuyRadioButtonFocus = true;
@@ -70,19 +70,19 @@ namespace CommonFrontEnd.ViewModel.Order
 		/// </summary>
 		private void StepRate(object parameter)
 		{
-			long result = 0L;
-			string text = b.wn.슱();
+			long scripCode = 0L;
+			string scripSymbol = b.wn.슱();
 			// Equity-style segments take the code and symbol from one pair of properties,
-			// derivative-style segments from another; any other segment keeps result at 0.
+			// derivative-style segments from another; any other segment keeps scripCode at 0.
 			if (ScripSelectedSegment == ScripSegment.Equity.ToString() || ScripSelectedSegment == ScripSegment.Debt.ToString() || ScripSelectedSegment == ScripSegment.EGR.ToString() || ScripSelectedSegment == ScripSegment.NEquity.ToString())
 			{
-				result = ScripSelectedCode;
-				text = ScripSymSelected?.TrimStart(Array.Empty<char>()).TrimEnd(Array.Empty<char>());
+				scripCode = ScripSelectedCode;
+				scripSymbol = ScripSymSelected?.TrimStart(Array.Empty<char>()).TrimEnd(Array.Empty<char>());
 			}
 			else if (ScripSelectedSegment == ScripSegment.Derivative.ToString() || ScripSelectedSegment == ScripSegment.Currency.ToString() || ScripSelectedSegment == ScripSegment.Commodity.ToString())
 			{
-				result = ScripCodeSelected;
-				text = ScripIDSelected?.TrimStart(Array.Empty<char>()).TrimEnd(Array.Empty<char>());
+				scripCode = ScripCodeSelected;
+				scripSymbol = ScripIDSelected?.TrimStart(Array.Empty<char>()).TrimEnd(Array.Empty<char>());
 			}
 			if (orderEntryWindow.쌇싩.IsFocused)
 			{
@@ -90,7 +90,7 @@ namespace CommonFrontEnd.ViewModel.Order
 				ErrorMsg = string.Empty;
 				// The current text is validated before stepping so an invalid price is reported in
 				// ErrorMsg and never passed to RateKeyFunction.
-				CommonFrontEnd.Common.Validations.ValidatePrice1(Convert.ToString(result), orderEntryWindow.쌇싩.Text, ref error, ref messageCategory, 'R');
+				CommonFrontEnd.Common.Validations.ValidatePrice1(Convert.ToString(scripCode), orderEntryWindow.쌇싩.Text, ref error, ref messageCategory, 'R');
 				if (error != string.Empty)
 				{
 					ErrorMsg = error;
@@ -98,11 +98,11 @@ namespace CommonFrontEnd.ViewModel.Order
 				}
 				if (Convert.ToString(parameter) == b.wn.쌆쌕())
 				{
-					orderEntryWindow.쌇싩.Text = CommonFrontEnd.Common.CommonFunctions.RateKeyFunction(orderEntryWindow.쌇싩.Text, result, b.wn.쌆쌕());
+					orderEntryWindow.쌇싩.Text = CommonFrontEnd.Common.CommonFunctions.RateKeyFunction(orderEntryWindow.쌇싩.Text, scripCode, b.wn.쌆쌕());
 				}
 				else if (Convert.ToString(parameter) == b.wn.쌆슨())
 				{
-					orderEntryWindow.쌇싩.Text = CommonFrontEnd.Common.CommonFunctions.RateKeyFunction(orderEntryWindow.쌇싩.Text, result, b.wn.쌆슨());
+					orderEntryWindow.쌇싩.Text = CommonFrontEnd.Common.CommonFunctions.RateKeyFunction(orderEntryWindow.쌇싩.Text, scripCode, b.wn.쌆슨());
 				}
 			}
 			// The second box is handled independently of the first, so focus alone decides which
@@ -113,18 +113,18 @@ namespace CommonFrontEnd.ViewModel.Order
 			}
 			string error2 = string.Empty;
 			ErrorMsg = string.Empty;
-			CommonFrontEnd.Common.Validations.ValidatePrice1(Convert.ToString(result), orderEntryWindow.쌇싗.Text, ref error2, ref messageCategory, 'R');
+			CommonFrontEnd.Common.Validations.ValidatePrice1(Convert.ToString(scripCode), orderEntryWindow.쌇싗.Text, ref error2, ref messageCategory, 'R');
 			if (error2 != string.Empty)
 			{
 				ErrorMsg = error2;
 			}
 			else if (Convert.ToString(parameter) == b.wn.쌆쌕())
 			{
-				orderEntryWindow.쌇싗.Text = CommonFrontEnd.Common.CommonFunctions.RateKeyFunction(orderEntryWindow.쌇싗.Text, result, b.wn.쌆쌕());
+				orderEntryWindow.쌇싗.Text = CommonFrontEnd.Common.CommonFunctions.RateKeyFunction(orderEntryWindow.쌇싗.Text, scripCode, b.wn.쌆쌕());
 			}
 			else if (Convert.ToString(parameter) == b.wn.쌆슨())
 			{
-				orderEntryWindow.쌇싗.Text = CommonFrontEnd.Common.CommonFunctions.RateKeyFunction(orderEntryWindow.쌇싗.Text, result, b.wn.쌆슨());
+				orderEntryWindow.쌇싗.Text = CommonFrontEnd.Common.CommonFunctions.RateKeyFunction(orderEntryWindow.쌇싗.Text, scripCode, b.wn.쌆슨());
 			}
 		}
 
@@ -134,38 +134,38 @@ namespace CommonFrontEnd.ViewModel.Order
 		/// </summary>
 		private void StepQuantity(object parameter)
 		{
-			long result = 0L;
-			string text = b.wn.슱();
-			int num = 0;
+			long scripCode = 0L;
+			string scripSymbol = b.wn.슱();
+			int marketLot = 0;
 			steppedQuantity = 0L;
 			// A non-numeric or empty qty parses as 0, so stepping starts from zero rather than
 			// failing.
 			long.TryParse(qty, out steppedQuantity);
 			if (ScripSelectedSegment == ScripSegment.Equity.ToString() || ScripSelectedSegment == ScripSegment.Debt.ToString() || ScripSelectedSegment == ScripSegment.EGR.ToString() || ScripSelectedSegment == ScripSegment.NEquity.ToString())
 			{
-				result = ScripSelectedCode;
-				text = ScripSymSelected?.TrimStart(Array.Empty<char>()).TrimEnd(Array.Empty<char>());
+				scripCode = ScripSelectedCode;
+				scripSymbol = ScripSymSelected?.TrimStart(Array.Empty<char>()).TrimEnd(Array.Empty<char>());
 			}
 			else if (ScripSelectedSegment == ScripSegment.Derivative.ToString() || ScripSelectedSegment == ScripSegment.Currency.ToString() || ScripSelectedSegment == ScripSegment.Commodity.ToString())
 			{
-				result = ScripCodeSelected;
-				text = ScripIDSelected?.TrimStart(Array.Empty<char>()).TrimEnd(Array.Empty<char>());
+				scripCode = ScripCodeSelected;
+				scripSymbol = ScripIDSelected?.TrimStart(Array.Empty<char>()).TrimEnd(Array.Empty<char>());
 			}
 			// Throws KeyNotFoundException when the scrip code is not in the master dictionary,
 			// including the default 0 left when the segment matched neither group above.
-			num = CommonFrontEnd.SharedMemories.MasterSharedMemory.objScripMasterDictAll[result].MarketLot;
+			marketLot = CommonFrontEnd.SharedMemories.MasterSharedMemory.objScripMasterDictAll[scripCode].MarketLot;
 			if (Convert.ToString(parameter) == b.wn.쌆쌕())
 			{
-				steppedQuantity += num;
+				steppedQuantity += marketLot;
 			}
 			else if (Convert.ToString(parameter) == b.wn.쌆슨())
 			{
 				// Stepping down never leaves a zero or negative quantity: it falls back to one
 				// lot, e.g. qty 50 with lot 100 becomes 100 instead of -50.
-				steppedQuantity -= num;
+				steppedQuantity -= marketLot;
 				if (!(steppedQuantity > 0))
 				{
-					steppedQuantity = num;
+					steppedQuantity = marketLot;
 				}
 			}
 			// Any parameter other than the two step keys leaves the parsed value unchanged, so qty

@@ -580,30 +580,30 @@ namespace CommonFrontEnd.ViewModel.Order
         /// ScripSelectedCode. Derivative, Currency and Commodity use ScripCodeSelected. For any
         /// other or null segment the code stays 0 and "0" is validated.
         /// </summary>
-        private void ValidateTypedQuantity(string a)
+        private void ValidateTypedQuantity(string typedText)
         {
-            long c = 0;
+            long scripCode = 0;
             // TrimStart and TrimEnd with an empty char array strip whitespace, so " Equity " still
             // matches. A null segment stays null and matches no branch.
             string seg = ScripSelectedSegment?.TrimStart(new Char[] { }).TrimEnd(new Char[] { });
             // A null argument stays null here and is passed on to validation as null.
-            string qty = a?.TrimStart(new Char[] { }).TrimEnd(new Char[] { });
+            string qty = typedText?.TrimStart(new Char[] { }).TrimEnd(new Char[] { });
 
             // Segment names are compared as enum ToString text, so the comparison is
             // case-sensitive here.
             if (seg == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Equity.ToString() || seg == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Debt.ToString() || seg == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.EGR.ToString() || seg == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.NEquity.ToString())
             {
-                c = ScripSelectedCode;
+                scripCode = ScripSelectedCode;
             }
             else if ((seg == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Derivative.ToString()) || seg == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Currency.ToString() || seg == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Commodity.ToString())
             {
-                c = ScripCodeSelected;
+                scripCode = ScripCodeSelected;
             }
 
             // Reset before validating so a message from an earlier keystroke is never reported
             // again when the new quantity passes.
             errorMessage = string.Empty;
-            CommonFrontEnd.Common.Validations.ValidateQuantity1(Convert.ToString(c), qty, ref errorMessage, ref messageCategory);
+            CommonFrontEnd.Common.Validations.ValidateQuantity1(Convert.ToString(scripCode), qty, ref errorMessage, ref messageCategory);
 
             // ErrorMsg is written on every call, either with the new message or cleared, so the
             // screen always reflects the last entry only.

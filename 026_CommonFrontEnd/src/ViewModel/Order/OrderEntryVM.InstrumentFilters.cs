@@ -324,7 +324,7 @@ namespace CommonFrontEnd.ViewModel.Order
             /// Expiry is compared as text, ignoring case and surrounding spaces on both sides.
             /// StrikePrice must be equal exactly.
             /// </summary>
-            internal bool Matches(CommonFrontEnd.SharedMemories.DerivativeMasterBase a) => a.UnderlyingAsset == Context.Owner.UnderAssetSelected && a.InstrumentType == Context.Owner.쌖싴 && a.OptionType == Context.Owner.SubIntrTypeSelected && a.ExpiryDate.Trim().ToUpper() == Context.Expiry.ToUpper().Trim() && a.StrikePrice == StrikePrice;
+            internal bool Matches(CommonFrontEnd.SharedMemories.DerivativeMasterBase a) => a.UnderlyingAsset == Context.Owner.UnderAssetSelected && a.InstrumentType == Context.Owner._strikeInstrumentType && a.OptionType == Context.Owner.SubIntrTypeSelected && a.ExpiryDate.Trim().ToUpper() == Context.Expiry.ToUpper().Trim() && a.StrikePrice == StrikePrice;
         }
 
         private sealed class DerivativeStrategyStrikeFilter
@@ -343,7 +343,7 @@ namespace CommonFrontEnd.ViewModel.Order
             /// <summary>
             /// Any StrategyID of 0 or below passes here, not only -1 as in ExpiryFilter.
             /// </summary>
-            internal bool Matches(CommonFrontEnd.SharedMemories.CurrencyMasterBase a) => a.UnderlyingAsset == Context.Owner.UnderAssetSelected && a.InstrumentType == Context.Owner.쌖싴 && a.OptionType == Context.Owner.SubIntrTypeSelected && a.ExpiryDate.Trim().ToUpper() == Context.Expiry.ToUpper().Trim() && a.StrikePrice == StrikePrice && !(a.StrategyID > 0);
+            internal bool Matches(CommonFrontEnd.SharedMemories.CurrencyMasterBase a) => a.UnderlyingAsset == Context.Owner.UnderAssetSelected && a.InstrumentType == Context.Owner._strikeInstrumentType && a.OptionType == Context.Owner.SubIntrTypeSelected && a.ExpiryDate.Trim().ToUpper() == Context.Expiry.ToUpper().Trim() && a.StrikePrice == StrikePrice && !(a.StrategyID > 0);
         }
 
         private sealed class CurrencyStrategyStrikeFilter
@@ -363,7 +363,7 @@ namespace CommonFrontEnd.ViewModel.Order
             /// Context.Expiry is not used. The commodity expiry is DisplayExpiry, compared exactly
             /// with ExpDateSelected.
             /// </summary>
-            internal bool Matches(CommonFrontEnd.SharedMemories.ZALVITROCommodityMasterBaseCO a) => a.Asset == Context.Owner.UnderAssetSelected && a.ProductType == Context.Owner.쌖싴 && a.OptionType == Context.Owner.SubIntrTypeSelected && a.DisplayExpiry == Context.Owner.ExpDateSelected && a.StrikePrice == StrikePrice;
+            internal bool Matches(CommonFrontEnd.SharedMemories.ZALVITROCommodityMasterBaseCO a) => a.Asset == Context.Owner.UnderAssetSelected && a.ProductType == Context.Owner._strikeInstrumentType && a.OptionType == Context.Owner.SubIntrTypeSelected && a.DisplayExpiry == Context.Owner.ExpDateSelected && a.StrikePrice == StrikePrice;
         }
 
         /// <summary>

@@ -128,7 +128,7 @@ namespace CommonFrontEnd.ViewModel.Order
         private bool clientTypeRefreshEnabled;
         private bool 쌖싮;
         private bool _btnOCOLimitEnability;
-        private string 쌖싴;
+        private string _strikeInstrumentType;
         private string typedScripCode;
         private static NormalOrderEntry orderEntryWindow;
         private int _maxDropDownHeightType;

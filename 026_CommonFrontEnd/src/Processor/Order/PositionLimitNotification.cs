@@ -55,7 +55,7 @@ namespace CommonFrontEnd.Processor.Order
                     EMemLevelPosUMS objEMemberPositionUMS = new EMemLevelPosUMS();
                     // A reply of any other type casts to null through 'as', so the notice is
                     // ignored unless it carries at least one detail entry.
-                    objEMemberPositionUMS = (EMemLevelPosUMS)(oOrderReply as EMemLevelPosUMS);
+                    objEMemberPositionUMS = oOrderReply as EMemLevelPosUMS;
                     if (objEMemberPositionUMS != null && objEMemberPositionUMS.lstMemLevelPosDetailUMSGrp != null && objEMemberPositionUMS.lstMemLevelPosDetailUMSGrp.Count > 0)
                     {
                         EMemLevelPosDetailUMSGrp objEMemberPositionDetailUMSGrp = new EMemLevelPosDetailUMSGrp();

@@ -77,7 +77,7 @@ namespace CommonFrontEnd.Processor.Trade
             TradeUMS tradeUMS = new TradeUMS();
             bool isNewTrade = true;
             ProcessTrades(oEBaseTraderTradeReply);
-            tradeUMS = ProcessRawResponse(oEBaseTraderTradeReply, (int)MessageTypes.TRADER_OFFLINE_TRADE_REPLY);
+            tradeUMS = ProcessRawResponse(oEBaseTraderTradeReply, MessageTypes.TRADER_OFFLINE_TRADE_REPLY);
             // Limits are validated against the downloaded trade only when not logged in to BOW.
             if (SessionData.GETInstance.IsBOWLoggedIN == false)
             {

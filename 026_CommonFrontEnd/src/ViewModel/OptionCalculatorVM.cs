@@ -1873,7 +1873,7 @@ namespace CommonFrontEnd.ViewModel
             this.m_OInterestRate_d = m_OInterestRate_d / 100.0;
             this.m_ODividendYield_d = m_ODividendYield_d / 100.0;
             this.m_OVolatility_d = m_OVolatility_d / 100.0;
-            this.m_OTimetoExpire_d = (double)m_OTimetoExpire_d / 365.0;
+            this.m_OTimetoExpire_d = m_OTimetoExpire_d / 365.0;
             this.m_OCallPut_b = Standard_OPT_Output_CE_PE;
             this.m_OAmerEuro_b = StrikePrice_Style;
             // Any style other than European or American returns -1, and that value reaches the
@@ -2165,10 +2165,10 @@ namespace CommonFrontEnd.ViewModel
                 // Node [level, i] holds S·u^i·d^(level−i). Index 0 is the all-down path, and each
                 // other node is the up move from [level−1, i−1]. The break stops filling at
                 // i==level.
-                for (level = 1; level <= (int)MAX_TREELEVELS; level++)
+                for (level = 1; level <= MAX_TREELEVELS; level++)
                 {
                     m_PriceTree_d[level, 0] = m_PriceTree_d[level - 1, 0] * ed;
-                    for (i = 1; i <= (int)(MAX_TREELEVELS + 1); i++)
+                    for (i = 1; i <= MAX_TREELEVELS + 1; i++)
                     {
                         m_PriceTree_d[level, i] = m_PriceTree_d[level - 1, i - 1] * eu;
                         if (i == level)
@@ -2186,10 +2186,10 @@ namespace CommonFrontEnd.ViewModel
                 // Moving backward, each node's discounted continuation is compared with exercising
                 // at once, and the larger is kept. This is what makes the option American.
                 // Continuation here is p·up + (1−p)·down and is not multiplied by e^(−rΔt).
-                for (level = (int)(MAX_TREELEVELS - 1); level >= 0; level--)
+                for (level = MAX_TREELEVELS - 1; level >= 0; level--)
                     for (i = 0; i < (level + 1); i++)
                     {
-                        PremiumTemp_y = (m_PremiumTree_d[level + 1, i] * m_OProbDn_d) + (m_PremiumTree_d[level + 1, (int)(i + 1)] * m_OProbUp_d);
+                        PremiumTemp_y = (m_PremiumTree_d[level + 1, i] * m_OProbDn_d) + (m_PremiumTree_d[level + 1, i + 1] * m_OProbUp_d);
                         m_PremiumTree_d[level, i] = (callPut == LocalResources.Common_Op_OptCal_OptionType_Call) ? calc_Max(m_PriceTree_d[level, i] - m_OStrikePrice_d, PremiumTemp_y) : calc_Max(m_OStrikePrice_d - m_PriceTree_d[level, i], PremiumTemp_y);
                     }
                 // The root premium is held at a minimum of 0.

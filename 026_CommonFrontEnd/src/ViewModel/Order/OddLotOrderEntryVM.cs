@@ -2017,8 +2017,8 @@ namespace CommonFrontEnd.ViewModel.Order
                 SentOrderScripID = objOrderModel.ScripCodeID;
                 SentOrderBuyOrSell = objOrderModel.BuySellIndicator;
                 // The sent values are kept so the order can be matched to its response.
-                SentOrderQty = (int)objOrderModel.OriginalQty;
-                SentOrderPrice = (long)objOrderModel.Price;
+                SentOrderQty = objOrderModel.OriginalQty;
+                SentOrderPrice = objOrderModel.Price;
                 SentOrderClientID = objOrderModel.ClientId;
                 this.ErrorMsg = StringMessageConstants.OrderESP;
                 OrderRequestProcessor odRq = new OrderRequestProcessor(new AddOrder());
@@ -2244,7 +2244,7 @@ namespace CommonFrontEnd.ViewModel.Order
                 SentOrderScripCode = objOrderModel.ScripCode.ToString();
                 SentOrderScripID = objOrderModel.ScripCodeID;
                 SentOrderBuyOrSell = objOrderModel.BuySellIndicator;
-                SentOrderQty = (int)objOrderModel.OriginalQty;
+                SentOrderQty = objOrderModel.OriginalQty;
                 SentOrderPrice = objOrderModel.Price;
                 SentOrderClientID = objOrderModel.ClientId;
                 this.ErrorMsg = StringMessageConstants.OrderESP;
@@ -2461,11 +2461,11 @@ namespace CommonFrontEnd.ViewModel.Order
                 {
                     if (Convert.ToString(obj) == Constants.UpKeyValueChange)
                     {
-                        win.txtRate.Text = CommonFrontEnd.Common.CommonFunctions.RateKeyFunction(win.txtRate.Text, (long)scripCode, Constants.UpKeyValueChange);
+                        win.txtRate.Text = CommonFrontEnd.Common.CommonFunctions.RateKeyFunction(win.txtRate.Text, scripCode, Constants.UpKeyValueChange);
                     }
                     else if (Convert.ToString(obj) == Constants.DownKeyValueChange)
                     {
-                        win.txtRate.Text = CommonFrontEnd.Common.CommonFunctions.RateKeyFunction(win.txtRate.Text, (long)scripCode, Constants.DownKeyValueChange);
+                        win.txtRate.Text = CommonFrontEnd.Common.CommonFunctions.RateKeyFunction(win.txtRate.Text, scripCode, Constants.DownKeyValueChange);
                     }
                 }
             }

@@ -4368,7 +4368,7 @@ namespace CommonFrontEnd.ViewModel.Order
             long multiple = quotientval + 1;
 
             long mul = (long)MarketLot;
-            long DCQTYVAL = multiple * (long)mul;
+            long DCQTYVAL = multiple * mul;
 
             //To check if Dc_qty value is greater than the max qty for each sclice
             if (DCQTYVAL > Convert.ToInt64(MaximumQuantityPerSlice))

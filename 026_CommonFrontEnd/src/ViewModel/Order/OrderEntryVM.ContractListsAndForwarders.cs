@@ -517,25 +517,25 @@ namespace CommonFrontEnd.ViewModel.Order
         /// ScripCodeSelected is set to 0 when the lists are rebuilt, so straight after a rebuild
         /// these predicates match only a key of 0.
         /// </summary>
-        private Boolean IsIdExists(KeyValuePair<Int32, ScripDetails> kvp_0) { return kvp_0.Key == ScripCodeSelected; }
+        private Boolean IsIdExists(KeyValuePair<Int32, ScripDetails> kvp) { return kvp.Key == ScripCodeSelected; }
 
-        private Boolean b1(KeyValuePair<Int32, ScripDetails> kvp_0) { return kvp_0.Key == ScripCodeSelected; }
+        private Boolean b1(KeyValuePair<Int32, ScripDetails> kvp) { return kvp.Key == ScripCodeSelected; }
 
-        private Boolean b2(KeyValuePair<Int32, ScripDetails> kvp_0) { return kvp_0.Key == ScripCodeSelected; }
+        private Boolean b2(KeyValuePair<Int32, ScripDetails> kvp) { return kvp.Key == ScripCodeSelected; }
 
-        private Boolean cond4(KeyValuePair<Int32, ScripDetails> kvp_0) { return kvp_0.Key == ScripCodeSelected; }
+        private Boolean cond4(KeyValuePair<Int32, ScripDetails> kvp) { return kvp.Key == ScripCodeSelected; }
 
-        private Boolean cond5(KeyValuePair<Int32, ScripDetails> kvp_0) { return kvp_0.Key == ScripCodeSelected; }
+        private Boolean cond5(KeyValuePair<Int32, ScripDetails> kvp) { return kvp.Key == ScripCodeSelected; }
 
-        private Boolean cond6(KeyValuePair<Int32, ScripDetails> kvp_0) { return kvp_0.Key == ScripCodeSelected; }
+        private Boolean cond6(KeyValuePair<Int32, ScripDetails> kvp) { return kvp.Key == ScripCodeSelected; }
 
-        private Boolean cond8(KeyValuePair<Int32, ScripDetails> kvp_0) { return kvp_0.Key == ScripSelectedCode; }
+        private Boolean cond8(KeyValuePair<Int32, ScripDetails> kvp) { return kvp.Key == ScripSelectedCode; }
 
-        private Boolean c1(KeyValuePair<Int32, ScripDetails> kvp_0) { return kvp_0.Key == ScripSelectedCode; }
+        private Boolean c1(KeyValuePair<Int32, ScripDetails> kvp) { return kvp.Key == ScripSelectedCode; }
 
-        private Boolean cond10(KeyValuePair<Int32, ScripDetails> kvp_0) { return kvp_0.Key == ScripSelectedCode; }
+        private Boolean cond10(KeyValuePair<Int32, ScripDetails> kvp) { return kvp.Key == ScripSelectedCode; }
 
-        private Boolean cond11(KeyValuePair<Int32, ScripDetails> kvp_0) { return kvp_0.Key == ScripSelectedCode; }
+        private Boolean cond11(KeyValuePair<Int32, ScripDetails> kvp) { return kvp.Key == ScripSelectedCode; }
 
         private Boolean ScripFilteredByComboValue_BOWShortClient2(BowClientProfilingModel obclient) { return obclient.LoginId == BOWShortClientSelectedText; }
 

@@ -131,16 +131,16 @@ namespace CommonFrontEnd.ViewModel.Order
                                 // "123" looks up scrip 500123; six or more digits are taken as the
                                 // full scrip code.
                                 if (AppendedChar.Length < 6)
-                                    num = Convert.ToInt64(AppendedChar.Trim()) + 500000;
+                                    _typedScripCodeNumber = Convert.ToInt64(AppendedChar.Trim()) + 500000;
                                 else
-                                    num = Convert.ToInt64(AppendedChar.Trim());
+                                    _typedScripCodeNumber = Convert.ToInt64(AppendedChar.Trim());
                                 // The keystroke is marked handled before the lookup, so typed
                                 // digits never reach the combo's own text search, even when no
                                 // scrip matches.
                                 e.Handled = true;
-                                if (ScripCodeLst.Contains(num))
+                                if (ScripCodeLst.Contains(_typedScripCodeNumber))
                                 {
-                                    int Index = ScripCodeLst.IndexOf(num);
+                                    int Index = ScripCodeLst.IndexOf(_typedScripCodeNumber);
                                     if (Index != -1)
                                         ScripSelectedCode = ScripCodeLst[Index];
                                 }

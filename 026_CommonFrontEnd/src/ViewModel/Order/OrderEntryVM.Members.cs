@@ -107,7 +107,7 @@ namespace CommonFrontEnd.ViewModel.Order
         private int m_SegmentQty;
         private bool mCircuitBreaker;
         private static NormalOrderEntry mWindow;
-        private long num;
+        private long _typedScripCodeNumber;
         private int splitInstructionId;
         private string Message_Category;
         private string Validate_Message;

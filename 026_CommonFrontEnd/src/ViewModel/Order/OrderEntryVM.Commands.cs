@@ -710,7 +710,7 @@ namespace CommonFrontEnd.ViewModel.Order
             else if (FastOrderEntryViewModel.GetInstance._buySellFlag == CommonFrontEnd.Common.Enumerations.Order.BuySellFlag.S.ToString())
                 CommonFrontEnd.ViewModel.MainWindowVM.OrderEntrySellWindow_Click(CommonFrontEnd.Common.Enumerations.Order.BuySellTxt.Sell.ToString());
 
-            HideNormalOrderEntry((object)null);
+            HideNormalOrderEntry(null);
         }
         /// <summary>
         /// Restores the normal order entry window to its fixed default size of 300.816 by 810. It

@@ -1268,15 +1268,15 @@ namespace CommonFrontEnd.ViewModel.Admin
                         // Encoding.Default is the machine's ANSI code page. A file saved as UTF-8
                         // with non-ASCII text may not match the header constants.
                         streamReader = new StreamReader(fileStream, Encoding.Default);
-                        List<string> text = new List<string>();
+                        List<string> fileLines = new List<string>();
                         if (fileStream != null && streamReader != null)
                         {
                             while (!streamReader.EndOfStream)
                             {
-                                text.Add(streamReader.ReadLine());
+                                fileLines.Add(streamReader.ReadLine());
                             }
                         }
-                        Lines = text?.ToArray();
+                        Lines = fileLines?.ToArray();
                         ErrorWindowVM.TotalCount = 0;
                         // Line 0 must be the header. An empty file makes Lines empty, and the
                         // resulting index exception ends up in the outer catch, where it is

@@ -25,70 +25,70 @@ Partial Public Class frmListNetPosition
     ''' When True, the next InitializeColumnIndexes call reloads every column index and then clears
     ''' this flag.
     ''' </summary>
-    Private 퀠큇 As Boolean
+    Private mblnReloadColumnIndexes As Boolean
 
 
     ' Column Indexes for Position Details grid 
 
-    Private 큐퀲 As Short
+    Private mshtTokenColumnIndex As Short
 
-    Private 큐퀷 As Short
+    Private mshtExchangeColumnIndex As Short
 
-    Private 큐큨 As Short
+    Private mshtMarketColumnIndex As Short
 
-    Private 큐큜 As Short
+    Private mshtUserIdColumnIndex As Short
 
     Private 큐퀰 As Short
 
     Private 큐큊 As Short
 
-    Private 큐큰 As Short
+    Private mshtBuyQtyColumnIndex As Short
 
-    Private 큐퀯 As Short
+    Private mshtBuyValueColumnIndex As Short
 
-    Private 큐큸 As Short
+    Private mshtSellQtyColumnIndex As Short
 
-    Private 큐큱 As Short
+    Private mshtSellValueColumnIndex As Short
 
-    Private 큐퀟 As Short
+    Private mshtCFQtyColumnIndex As Short
 
-    Private 큐큶 As Short
+    Private mshtCFValueColumnIndex As Short
 
-    Private 큐퀹 As Short
+    Private mshtCFAvgPriceColumnIndex As Short
 
     Private 큐퀌 As Short
 
     Private 큐퀍 As Short
 
-    Private 큐퀦 As Short
+    Private mshtProfitLossColumnIndex As Short
 
-    Private 큐큎 As Short
+    Private mshtMTMPLColumnIndex As Short
 
-    Private 큐퀓 As Short
+    Private mshtMTMPLNSEColumnIndex As Short
 
-    Private 큐퀆 As Short
+    Private mshtM2MColumnIndex As Short
 
-    Private 큐큠 As Short
+    Private mshtM2MNSEColumnIndex As Short
 
-    Private 큐쿾 As Short
+    Private mshtBFQtyColumnIndex As Short
 
-    Private 큐퀔 As Short
+    Private mshtBFValueColumnIndex As Short
 
-    Private 큐퀚 As Short
+    Private mshtBFAvgPriceColumnIndex As Short
 
-    Private 큐퀎 As Short
+    Private mshtCMPColumnIndex As Short
 
-    Private 큐퀿 As Short
+    Private mshtCMPNSEColumnIndex As Short
 
-    Private 큐큆 As Short
+    Private mshtLTRepoRateColumnIndex As Short
 
-    Private 큐큤 As Short
+    Private mshtDealerIdColumnIndex As Short
 
-    Private 큐퀙 As Short
+    Private mshtUniqueIdentifierColumnIndex As Short
 
-    Private 큐큙 As Short
+    Private mshtCMPIdentifierColumnIndex As Short
 
-    Private 큐큡 As Short
+    Private mshtCMPIdentifierNSEColumnIndex As Short
 
     Private 큐큳 As Short
 
@@ -98,29 +98,29 @@ Partial Public Class frmListNetPosition
 
     Private 큐큈 As Short
 
-    Private 큐큘 As Short
+    Private mshtDayQtyColumnIndex As Short
 
-    Private 큐퀕 As Short
+    Private mshtDayAvgPriceColumnIndex As Short
 
-    Private 큐퀡 As Short
+    Private mshtDayValueColumnIndex As Short
 
-    Private 큐퀴 As Short
+    Private mshtDayM2MColumnIndex As Short
 
-    Private 큐큛 As Short
+    Private mshtDayM2MNSEColumnIndex As Short
 
-    Private 큐퀜 As Short
+    Private mshtDayPLColumnIndex As Short
 
-    Private 큐큇 As Short
+    Private mshtNSETokenColumnIndex As Short
 
-    Private 큐퀸 As Short
+    Private mshtBSETokenColumnIndex As Short
 
-    Private 큐큥 As Short
+    Private mshtISINColumnIndex As Short
 
     ''' <summary>
     ''' Key in the shared position table whose value is the stored download header string, which
     ''' ProcessPositionUpdate prepends to positions.
     ''' </summary>
-    Private 큐큔 As String
+    Private mstrHeaderKey As String
 
 #End Region 'Data Members
 
@@ -128,125 +128,125 @@ Partial Public Class frmListNetPosition
 
     Private Sub InitializeColumnIndexes()
 
-        ' Column indexes are read only while 퀠큇 is True. It is cleared at the end, so set it again
+        ' Column indexes are read only while mblnReloadColumnIndexes is True. It is cleared at the end, so set it again
         ' after the grid columns change.
-        If 퀠큇 = True Then
+        If mblnReloadColumnIndexes = True Then
 
             Dim objListControlData As InheritedList.InheritedVirtualListfast = 퀯()
             '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
             '''Initialize Column Indexes for Position Grid
             '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
-            큐퀲 = objListControlData.GetColumnIndex _
+            mshtTokenColumnIndex = objListControlData.GetColumnIndex _
                             (CType(MyBase.GetValue _
                                         (KeyMapConstants.TOKEN, _
                                          a.fn.퀈()), KeyMaps.FormColumnMap).ActualColumnName)
-            큐퀷 = objListControlData.GetColumnIndex _
+            mshtExchangeColumnIndex = objListControlData.GetColumnIndex _
                             (CType(MyBase.GetValue _
                                         (KeyMapConstants.EXCHANGE, _
                                          a.fn.퀈()), KeyMaps.FormColumnMap).ActualColumnName)
-            큐큨 = objListControlData.GetColumnIndex _
+            mshtMarketColumnIndex = objListControlData.GetColumnIndex _
                             (CType(MyBase.GetValue _
                                         (KeyMapConstants.MARKET, _
                                          a.fn.퀈()), FormColumnMap).ActualColumnName)
-            큐큜 = objListControlData.GetColumnIndex _
+            mshtUserIdColumnIndex = objListControlData.GetColumnIndex _
                             (CType(MyBase.GetValue _
                                         (KeyMapConstants.USERID, _
                                          a.fn.퀈()), KeyMaps.FormColumnMap).ActualColumnName)
-            큐큤 = objListControlData.GetColumnIndex(KeyMapConstants.DealerID)
+            mshtDealerIdColumnIndex = objListControlData.GetColumnIndex(KeyMapConstants.DealerID)
             큐퀰 = objListControlData.GetColumnIndex _
                             (a.fn.퀖퀟())
             큐큊 = objListControlData.GetColumnIndex _
                             (a.fn.큖퀻())
-            큐쿾 = objListControlData.GetColumnIndex _
+            mshtBFQtyColumnIndex = objListControlData.GetColumnIndex _
                             (CType(MyBase.GetValue _
                                         (KeyMapConstants.BFQTY, _
                                          a.fn.퀈()), KeyMaps.FormColumnMap).ActualColumnName)
-            큐퀔 = objListControlData.GetColumnIndex _
+            mshtBFValueColumnIndex = objListControlData.GetColumnIndex _
                             (CType(MyBase.GetValue _
                                         (KeyMapConstants.BFVAL, _
                                          a.fn.퀈()), KeyMaps.FormColumnMap).ActualColumnName)
-            큐퀚 = objListControlData.GetColumnIndex _
+            mshtBFAvgPriceColumnIndex = objListControlData.GetColumnIndex _
                             (CType(MyBase.GetValue _
                                         (KeyMapConstants.BFAVPR, a.fn.퀈()), FormColumnMap).ActualColumnName)
-            큐퀹 = objListControlData.GetColumnIndex _
+            mshtCFAvgPriceColumnIndex = objListControlData.GetColumnIndex _
                             (CType(MyBase.GetValue _
                                         (KeyMapConstants.CFAVPR, _
                                          a.fn.퀈()), KeyMaps.FormColumnMap).ActualColumnName)
-            큐퀟 = objListControlData.GetColumnIndex _
+            mshtCFQtyColumnIndex = objListControlData.GetColumnIndex _
                             (CType(MyBase.GetValue _
                                         (KeyMapConstants.CFQTY, _
                                          a.fn.퀈()), KeyMaps.FormColumnMap).ActualColumnName)
-            큐큶 = objListControlData.GetColumnIndex _
+            mshtCFValueColumnIndex = objListControlData.GetColumnIndex _
                             (CType(MyBase.GetValue _
                                         (KeyMapConstants.CFVAL, _
                                          a.fn.퀈()), KeyMaps.FormColumnMap).ActualColumnName)
-            큐쿾 = objListControlData.GetColumnIndex _
+            mshtBFQtyColumnIndex = objListControlData.GetColumnIndex _
                             (CType(MyBase.GetValue _
                                         (KeyMapConstants.BFQTY, _
                                          a.fn.퀈()), KeyMaps.FormColumnMap).ActualColumnName)
-            큐퀔 = objListControlData.GetColumnIndex _
+            mshtBFValueColumnIndex = objListControlData.GetColumnIndex _
                             (CType(MyBase.GetValue _
                                         (KeyMapConstants.BFVAL, _
                                          a.fn.퀈()), KeyMaps.FormColumnMap).ActualColumnName)
-            큐퀎 = objListControlData.GetColumnIndexForMultinames _
+            mshtCMPColumnIndex = objListControlData.GetColumnIndexForMultinames _
                             (CType(MyBase.GetValue _
                                         (KeyMapConstants.CMP, _
                                          a.fn.퀈()), KeyMaps.FormColumnMap).ActualColumnName, a.fn.퀈퀎())
-            큐큆 = objListControlData.GetColumnIndexForMultinames _
+            mshtLTRepoRateColumnIndex = objListControlData.GetColumnIndexForMultinames _
                             (CType(MyBase.GetValue _
                                         (KeyMapConstants.LTREPORATE, _
                                          a.fn.퀈()), KeyMaps.FormColumnMap).ActualColumnName, a.fn.퀈퀎())
-            큐큰 = objListControlData.GetColumnIndex _
+            mshtBuyQtyColumnIndex = objListControlData.GetColumnIndex _
                             (CType(MyBase.GetValue _
                                         (KeyMapConstants.BQTY, _
                                          a.fn.퀈()), KeyMaps.FormColumnMap).ActualColumnName)
-            큐퀯 = objListControlData.GetColumnIndex _
+            mshtBuyValueColumnIndex = objListControlData.GetColumnIndex _
                             (CType(MyBase.GetValue _
                                         (KeyMapConstants.BVAL, _
                                          a.fn.퀈()), KeyMaps.FormColumnMap).ActualColumnName)
-            큐큸 = objListControlData.GetColumnIndex _
+            mshtSellQtyColumnIndex = objListControlData.GetColumnIndex _
                             (CType(MyBase.GetValue _
                                         (KeyMapConstants.SQTY, _
                                          a.fn.퀈()), KeyMaps.FormColumnMap).ActualColumnName)
-            큐큱 = objListControlData.GetColumnIndex _
+            mshtSellValueColumnIndex = objListControlData.GetColumnIndex _
                             (CType(MyBase.GetValue _
                                         (KeyMapConstants.SVAL, _
                                          a.fn.퀈()), KeyMaps.FormColumnMap).ActualColumnName)
-            큐퀦 = objListControlData.GetColumnIndex _
+            mshtProfitLossColumnIndex = objListControlData.GetColumnIndex _
                             (CType(MyBase.GetValue _
                                         (KeyMapConstants.PROFITLOSS, _
                                          a.fn.퀈()), KeyMaps.FormColumnMap).ActualColumnName)
-            큐퀆 = objListControlData.GetColumnIndex _
+            mshtM2MColumnIndex = objListControlData.GetColumnIndex _
                             (CType(MyBase.GetValue _
                                         (KeyMapConstants.M2M, _
                                          a.fn.퀈()), KeyMaps.FormColumnMap).ActualColumnName)
 
-            큐큎 = objListControlData.GetColumnIndex(KeyMaps.KeyMapConstants.MTMPL)
-            큐큘 = objListControlData.GetColumnIndex(KeyMaps.KeyMapConstants.DayQty)
-            큐퀕 = objListControlData.GetColumnIndex(KeyMaps.KeyMapConstants.DayAvPr)
-            큐퀡 = objListControlData.GetColumnIndex(KeyMaps.KeyMapConstants.DayVal)
-            큐퀴 = objListControlData.GetColumnIndex(KeyMaps.KeyMapConstants.DayM2M)
-            큐큛 = objListControlData.GetColumnIndex(KeyMaps.KeyMapConstants.DayM2M_NSE)
-            큐퀜 = objListControlData.GetColumnIndex(KeyMaps.KeyMapConstants.DayPL)
-            큐큠 = objListControlData.GetColumnIndex(KeyMaps.KeyMapConstants.M2M_NSE)
-            큐퀓 = objListControlData.GetColumnIndex(KeyMaps.KeyMapConstants.MTMPL_NSE)
-            큐퀿 = objListControlData.GetColumnIndex(KeyMaps.KeyMapConstants.CMP_NSE)
+            mshtMTMPLColumnIndex = objListControlData.GetColumnIndex(KeyMaps.KeyMapConstants.MTMPL)
+            mshtDayQtyColumnIndex = objListControlData.GetColumnIndex(KeyMaps.KeyMapConstants.DayQty)
+            mshtDayAvgPriceColumnIndex = objListControlData.GetColumnIndex(KeyMaps.KeyMapConstants.DayAvPr)
+            mshtDayValueColumnIndex = objListControlData.GetColumnIndex(KeyMaps.KeyMapConstants.DayVal)
+            mshtDayM2MColumnIndex = objListControlData.GetColumnIndex(KeyMaps.KeyMapConstants.DayM2M)
+            mshtDayM2MNSEColumnIndex = objListControlData.GetColumnIndex(KeyMaps.KeyMapConstants.DayM2M_NSE)
+            mshtDayPLColumnIndex = objListControlData.GetColumnIndex(KeyMaps.KeyMapConstants.DayPL)
+            mshtM2MNSEColumnIndex = objListControlData.GetColumnIndex(KeyMaps.KeyMapConstants.M2M_NSE)
+            mshtMTMPLNSEColumnIndex = objListControlData.GetColumnIndex(KeyMaps.KeyMapConstants.MTMPL_NSE)
+            mshtCMPNSEColumnIndex = objListControlData.GetColumnIndex(KeyMaps.KeyMapConstants.CMP_NSE)
 
-            큐큡 = objListControlData.GetColumnIndex _
+            mshtCMPIdentifierNSEColumnIndex = objListControlData.GetColumnIndex _
                             (KeyMaps.KeyMapConstants.CMPIndentifier_NSE)
 
-            큐큇 = objListControlData.GetColumnIndex _
+            mshtNSETokenColumnIndex = objListControlData.GetColumnIndex _
                          (KeyMapConstants.NSETOKEN)
-            큐퀸 = objListControlData.GetColumnIndex _
+            mshtBSETokenColumnIndex = objListControlData.GetColumnIndex _
                             (KeyMaps.KeyMapConstants.BSETOKEN)
 
-            큐큥 = objListControlData.GetColumnIndex _
+            mshtISINColumnIndex = objListControlData.GetColumnIndex _
                 (KeyMaps.KeyMapConstants.ISIN)
 
-            큐퀙 = objListControlData.GetColumnIndex _
+            mshtUniqueIdentifierColumnIndex = objListControlData.GetColumnIndex _
                (KeyMapConstants.UniqueIdentifier)
 
-            큐큙 = objListControlData.GetColumnIndex _
+            mshtCMPIdentifierColumnIndex = objListControlData.GetColumnIndex _
                    (KeyMaps.KeyMapConstants.CMPIndentifier)
 
             큐큳 = objListControlData.GetColumnIndex _
@@ -268,7 +268,7 @@ Partial Public Class frmListNetPosition
 
             objListControlData = Nothing
 
-            퀠큇 = False
+            mblnReloadColumnIndexes = False
         End If
     End Sub
 
@@ -736,9 +736,9 @@ Partial Public Class frmListNetPosition
 
             ' Without a stored header, strExistingUpdatedPositions keeps its default and positions
             ' are parsed without a header segment.
-            If Global.큕.퀭.gobjNetPositionCache.ContainsKey(큐큔) = True Then
+            If Global.큕.퀭.gobjNetPositionCache.ContainsKey(mstrHeaderKey) = True Then
                 strExistingPositions = _
-                    CType(Global.큕.퀭.gobjNetPositionCache(큐큔), System.[String])
+                    CType(Global.큕.퀭.gobjNetPositionCache(mstrHeaderKey), System.[String])
 
                 nSeperatorposn = strExistingPositions.IndexOf(a.fn.퀫퀕(), 0)
                 strExistingUpdatedPositions = _
@@ -807,12 +807,12 @@ Partial Public Class frmListNetPosition
             Dim nSettlementToken As String = CStr(-1)
 
 
-            ' Runs only when 퀿큵 is set, 퀠큋 is 3, the market id matches a.fn.퀕퀋() and column 큐큙 was
+            ' Runs only when 퀿큵 is set, 퀠큋 is 3, the market id matches a.fn.퀕퀋() and column mshtCMPIdentifierColumnIndex was
             ' mapped. -999 is treated as a column that is not present.
             If Global.큕.퀭.퀿큵 = True AndAlso 퀠큋 = 3 Then
                 If nMarketId = a.fn.퀕퀋() Then
 
-                    If 큐큙 <> -999 Then
+                    If mshtCMPIdentifierColumnIndex <> -999 Then
                         'check at netposition level
 
                         Dim strPositionStatus As String = strToken
@@ -839,7 +839,7 @@ Partial Public Class frmListNetPosition
                             ' Only when field 1 equals a.fn.퀒() does the settlement info override
                             ' market id and token again, using the same field positions.
                             If strCMPUnderlyingKey = a.fn.퀒() Then
-                                If 큐큡 <> -999 Then
+                                If mshtCMPIdentifierNSEColumnIndex <> -999 Then
                                     Dim strSettlementStatus As String = strSettlementInfo
 
                                     If strSettlementStatus <> a.fn.퀈() Then
@@ -929,7 +929,7 @@ Partial Public Class frmListNetPosition
                 Dim nPos As Integer = strExistingUpdatedPositions.IndexOf(a.fn.퀫퀕())
 
                 ' Field names come from the first separator-terminated piece of the stored header
-                ' segment. If no header was stored under 큐큔 the segment is empty, Substring gets
+                ' segment. If no header was stored under mstrHeaderKey the segment is empty, Substring gets
                 ' length -1 and throws, and the catch drops the update, so equity and EGR updates
                 ' need a prior download.
                 Dim szData As String = strExistingUpdatedPositions.Substring(0, strExistingUpdatedPositions.IndexOf(a.fn.퀫퀕(), 0))

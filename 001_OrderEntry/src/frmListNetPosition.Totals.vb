@@ -8,41 +8,41 @@ Partial Public Class frmListNetPosition
 	Implements IBaseForm
 
 #Region "Private Variables"
-	Private 퀠퀼 As Boolean
-	Private 큐큵 As Integer
-	Private 큐큃 As Double
-	Private 큐퀵 As Double
-	Private 큐퀏 As Double
-	Private 큐퀐 As Double
+	Private mblnColumnsChanged As Boolean
+	Private mintItemCount As Integer
+	Private mdblRunningBuyValue As Double
+	Private mdblRunningSellValue As Double
+	Private mdblRunningBuyQty As Double
+	Private mdblRunningSellQty As Double
 	Private 큐큺 As Double
-	Private 큐퀭 As Double
-	Private 큐퀛 As Integer
-	Private 큐퀗 As Double
-	Private 큐큂 As Integer
-	Private 큐퀧 As Double
-	Private 큐큖 As Integer
-	Private 큐퀁 As Double
-	Private 큐큢 As Integer
-	Private 큐퀖 As Double
-	Private 큐큋 As Double
-	Private 큐퀻 As Double
-	Private 큐큟 As Double
-	Private 큐퀄 As Double
-	Private 큐큯 As Double
-	Private 큐큍 As Integer
-	Private 큐퀶 As Double
-	Private 큐퀣 As Integer
-	Private 큐퀮 As Double
-	Private 큐큩 As Double
-	Private 큐큄 As Double
-	Private 큐큏 As Double
-	Private 큐큚 As Double
-	Private 큐퀃 As Double
-	Private 큐퀼 As Integer
-	Private 큐큀 As Double
-	Private 큐퀑 As Integer
-	Private 큐큷 As Double
-	Private 큐쿻 As String
+	Private mdblRunningMTMPL As Double
+	Private mintRowBuyQty As Integer
+	Private mdblRowBuyValue As Double
+	Private mintRowSellQty As Integer
+	Private mdblRowSellValue As Double
+	Private mintRowCFQty As Integer
+	Private mdblRowCFValue As Double
+	Private mintRowBFQty As Integer
+	Private mdblRowBFValue As Double
+	Private mdblRowProfitLoss As Double
+	Private mdblRowM2M As Double
+	Private mdblRowMTMPL As Double
+	Private mdblRowM2MNSE As Double
+	Private mdblRowMTMPLNSE As Double
+	Private mintRecountBuyQty As Integer
+	Private mdblRecountBuyValue As Double
+	Private mintRecountSellQty As Integer
+	Private mdblRecountSellValue As Double
+	Private mdblRecountProfitLoss As Double
+	Private mdblRecountM2M As Double
+	Private mdblRecountMTMPL As Double
+	Private mdblTotalM2MNSE As Double
+	Private mdblTotalMTMPLNSE As Double
+	Private mintRecountCFQty As Integer
+	Private mdblRecountCFValue As Double
+	Private mintRecountBFQty As Integer
+	Private mdblRecountBFValue As Double
+	Private mstrCurrentValue As String
 #End Region
 
 
@@ -65,59 +65,59 @@ Partial Public Class frmListNetPosition
 			If objRow Is Nothing Then Exit Sub
 			' A column index below zero means the column isn't in the list, so its figure is left
 			' as it was.
-			If Not 큐퀷 < 0 Then strExchange = lstView.GetValueOfObjectAt(objRow, 큐퀷).Trim()
-			If Not 큐큨 < 0 Then
-				strMarketType = lstView.GetValueOfObjectAt(objRow, 큐큨).Trim()
+			If Not mshtExchangeColumnIndex < 0 Then strExchange = lstView.GetValueOfObjectAt(objRow, mshtExchangeColumnIndex).Trim()
+			If Not mshtMarketColumnIndex < 0 Then
+				strMarketType = lstView.GetValueOfObjectAt(objRow, mshtMarketColumnIndex).Trim()
 				' Currency rows keep 4 decimals in the sums; every other market rounds to 2.
 				If strMarketType = Constants.General.MKT_CURRENCY_VALUE Then nDecimals = 4
 			End If
 			' An empty cell counts as 0. Text that Integer.Parse rejects, such as "12.5", throws
 			' before any total changes, so the row adds nothing.
-			If Not 큐큰 < 0 Then
-				strQty1 = lstView.GetValueOfObjectAt(objRow, 큐큰).Trim()
-				큐퀛 = Integer.Parse(CStr(IIf(strQty1.Length > 0, strQty1, 0)))
+			If Not mshtBuyQtyColumnIndex < 0 Then
+				strQty1 = lstView.GetValueOfObjectAt(objRow, mshtBuyQtyColumnIndex).Trim()
+				mintRowBuyQty = Integer.Parse(CStr(IIf(strQty1.Length > 0, strQty1, 0)))
 			End If
-			If Not 큐퀯 < 0 Then
-				strValue1 = lstView.GetValueOfObjectAt(objRow, 큐퀯).Trim()
-				큐퀗 = CDbl(IIf(strValue1.Length > 0, strValue1, 0))
+			If Not mshtBuyValueColumnIndex < 0 Then
+				strValue1 = lstView.GetValueOfObjectAt(objRow, mshtBuyValueColumnIndex).Trim()
+				mdblRowBuyValue = CDbl(IIf(strValue1.Length > 0, strValue1, 0))
 			End If
-			If Not 큐큸 < 0 Then
-				strQty2 = lstView.GetValueOfObjectAt(objRow, 큐큸).Trim()
-				큐큂 = Integer.Parse(CStr(IIf(strQty2.Length > 0, strQty2, 0)))
+			If Not mshtSellQtyColumnIndex < 0 Then
+				strQty2 = lstView.GetValueOfObjectAt(objRow, mshtSellQtyColumnIndex).Trim()
+				mintRowSellQty = Integer.Parse(CStr(IIf(strQty2.Length > 0, strQty2, 0)))
 			End If
-			If Not 큐큱 < 0 Then
-				strValue2 = lstView.GetValueOfObjectAt(objRow, 큐큱).Trim()
-				큐퀧 = CDbl(IIf(strValue2.Length > 0, strValue2, 0))
+			If Not mshtSellValueColumnIndex < 0 Then
+				strValue2 = lstView.GetValueOfObjectAt(objRow, mshtSellValueColumnIndex).Trim()
+				mdblRowSellValue = CDbl(IIf(strValue2.Length > 0, strValue2, 0))
 			End If
-			If Not 큐퀟 < 0 Then
-				strQty3 = lstView.GetValueOfObjectAt(objRow, 큐퀟).Trim()
-				큐큖 = Integer.Parse(CStr(IIf(strQty3.Length > 0, strQty3, 0)))
+			If Not mshtCFQtyColumnIndex < 0 Then
+				strQty3 = lstView.GetValueOfObjectAt(objRow, mshtCFQtyColumnIndex).Trim()
+				mintRowCFQty = Integer.Parse(CStr(IIf(strQty3.Length > 0, strQty3, 0)))
 			End If
-			If Not 큐큶 < 0 Then
-				strValue3 = lstView.GetValueOfObjectAt(objRow, 큐큶).Trim()
-				큐퀁 = CDbl(IIf(strValue3.Length > 0, strValue3, 0))
+			If Not mshtCFValueColumnIndex < 0 Then
+				strValue3 = lstView.GetValueOfObjectAt(objRow, mshtCFValueColumnIndex).Trim()
+				mdblRowCFValue = CDbl(IIf(strValue3.Length > 0, strValue3, 0))
 			End If
-			If Not 큐퀦 < 0 Then
-				strAmount1 = lstView.GetValueOfObjectAt(objRow, 큐퀦).Trim()
-				큐큋 = CDbl(IIf(strAmount1.Length > 0, strAmount1, 0))
+			If Not mshtProfitLossColumnIndex < 0 Then
+				strAmount1 = lstView.GetValueOfObjectAt(objRow, mshtProfitLossColumnIndex).Trim()
+				mdblRowProfitLoss = CDbl(IIf(strAmount1.Length > 0, strAmount1, 0))
 			End If
-			If Not 큐퀆 < 0 Then
-				strAmount2 = lstView.GetValueOfObjectAt(objRow, 큐퀆).Trim()
-				큐퀻 = CDbl(IIf(strAmount2.Length > 0, strAmount2, 0))
+			If Not mshtM2MColumnIndex < 0 Then
+				strAmount2 = lstView.GetValueOfObjectAt(objRow, mshtM2MColumnIndex).Trim()
+				mdblRowM2M = CDbl(IIf(strAmount2.Length > 0, strAmount2, 0))
 			End If
-			If Not 큐큎 < 0 Then
-				strAmount3 = lstView.GetValueOfObjectAt(objRow, 큐큎).Trim()
-				큐큟 = CDbl(IIf(strAmount3.Length > 0, strAmount3, 0))
+			If Not mshtMTMPLColumnIndex < 0 Then
+				strAmount3 = lstView.GetValueOfObjectAt(objRow, mshtMTMPLColumnIndex).Trim()
+				mdblRowMTMPL = CDbl(IIf(strAmount3.Length > 0, strAmount3, 0))
 			End If
 			' These two extra figures are read only for NSE rows, and only when 퀠큋 is 3.
 			If Global.큕.퀭.퀿큵 AndAlso strExchange = Constants.General.EX_NSE_VALUE AndAlso 퀠큋 = 3 Then
-				If Not 큐큠 < 0 Then
-					strExtra1 = lstView.GetValueOfObjectAt(objRow, 큐큠).Trim()
-					큐퀄 = CDbl(IIf(strExtra1.Length > 0, strExtra1, 0))
+				If Not mshtM2MNSEColumnIndex < 0 Then
+					strExtra1 = lstView.GetValueOfObjectAt(objRow, mshtM2MNSEColumnIndex).Trim()
+					mdblRowM2MNSE = CDbl(IIf(strExtra1.Length > 0, strExtra1, 0))
 				End If
-				If Not 큐퀓 < 0 Then
-					strExtra2 = lstView.GetValueOfObjectAt(objRow, 큐퀓).Trim()
-					큐큯 = CDbl(IIf(strExtra2.Length > 0, strExtra2, 0))
+				If Not mshtMTMPLNSEColumnIndex < 0 Then
+					strExtra2 = lstView.GetValueOfObjectAt(objRow, mshtMTMPLNSEColumnIndex).Trim()
+					mdblRowMTMPLNSE = CDbl(IIf(strExtra2.Length > 0, strExtra2, 0))
 				End If
 			End If
 			lstView = Nothing
@@ -126,46 +126,46 @@ Partial Public Class frmListNetPosition
 				' 1234.5 + 0.256 = 1234.756 becomes "1,234.76" and then 1234.76. CDbl reads the
 				' group separators back under the same culture.
 				If Not bRemove Then
-					큐퀏 += 큐퀛
-					큐큃 = CDbl(FormatNumber(큐큃 + 큐퀗, nDecimals, TriState.True))
-					큐퀐 += 큐큂
-					큐퀵 = CDbl(FormatNumber(큐퀵 + 큐퀧, nDecimals, TriState.True))
+					mdblRunningBuyQty += mintRowBuyQty
+					mdblRunningBuyValue = CDbl(FormatNumber(mdblRunningBuyValue + mdblRowBuyValue, nDecimals, TriState.True))
+					mdblRunningSellQty += mintRowSellQty
+					mdblRunningSellValue = CDbl(FormatNumber(mdblRunningSellValue + mdblRowSellValue, nDecimals, TriState.True))
 					Dim dblTotal As Double = 0
-					' 큐퀭 is also guarded by lObjLck elsewhere. Copying it inside the lock passes a
+					' mdblRunningMTMPL is also guarded by lObjLck elsewhere. Copying it inside the lock passes a
 					' value that can't change halfway through the call. lObjLck must be assigned
 					' first, because SyncLock on Nothing throws into the catch below.
 					SyncLock lObjLck
-						큐퀭 = CDbl(FormatNumber(큐퀭 + 큐큟, nDecimals, TriState.True))
-						dblTotal = 큐퀭
+						mdblRunningMTMPL = CDbl(FormatNumber(mdblRunningMTMPL + mdblRowMTMPL, nDecimals, TriState.True))
+						dblTotal = mdblRunningMTMPL
 					End SyncLock
-					Me.큕(퀯().GetItemCount(), 큐큃, 큐퀏, 큐퀵, 큐퀐, dblTotal)
+					Me.큕(퀯().GetItemCount(), mdblRunningBuyValue, mdblRunningBuyQty, mdblRunningSellValue, mdblRunningSellQty, dblTotal)
 					dblTotal = 0
 				Else
-					큐퀏 -= 큐퀛
-					큐큃 = CDbl(FormatNumber(큐큃 - 큐퀗, nDecimals, TriState.True))
-					큐퀐 -= 큐큂
-					큐퀵 = CDbl(FormatNumber(큐퀵 - 큐퀧, nDecimals, TriState.True))
+					mdblRunningBuyQty -= mintRowBuyQty
+					mdblRunningBuyValue = CDbl(FormatNumber(mdblRunningBuyValue - mdblRowBuyValue, nDecimals, TriState.True))
+					mdblRunningSellQty -= mintRowSellQty
+					mdblRunningSellValue = CDbl(FormatNumber(mdblRunningSellValue - mdblRowSellValue, nDecimals, TriState.True))
 					SyncLock lObjLck
-						큐퀭 = CDbl(FormatNumber(큐퀭 - 큐큟, nDecimals, TriState.True))
+						mdblRunningMTMPL = CDbl(FormatNumber(mdblRunningMTMPL - mdblRowMTMPL, nDecimals, TriState.True))
 					End SyncLock
 				End If
 			Else
-				큐큵 = 퀯().GetItemCount()
-				큐퀏 += 큐퀛
-				큐큃 += 큐퀗
-				큐퀐 += 큐큂
-				큐퀵 += 큐퀧
+				mintItemCount = 퀯().GetItemCount()
+				mdblRunningBuyQty += mintRowBuyQty
+				mdblRunningBuyValue += mdblRowBuyValue
+				mdblRunningSellQty += mintRowSellQty
+				mdblRunningSellValue += mdblRowSellValue
 				Dim dblTotal As Double = 0
-				' Reads 큐퀭 under the same lock as the add and remove paths.
+				' Reads mdblRunningMTMPL under the same lock as the add and remove paths.
 				SyncLock lObjLck
-					큐큺 += 큐큟
-					dblTotal = 큐퀭
+					큐큺 += mdblRowMTMPL
+					dblTotal = mdblRunningMTMPL
 				End SyncLock
-				Me.큕(큐큵, 큐큃, 큐퀏, 큐퀵, 큐퀐, dblTotal)
+				Me.큕(mintItemCount, mdblRunningBuyValue, mdblRunningBuyQty, mdblRunningSellValue, mdblRunningSellQty, dblTotal)
 				dblTotal = 0
 				If Global.큕.퀭.퀿큵 Then
-					큐큚 = CDbl(FormatNumber(큐큚 + 큐퀄, nDecimals, TriState.True))
-					큐퀃 = CDbl(FormatNumber(큐퀃 + 큐큯, nDecimals, TriState.True))
+					mdblTotalM2MNSE = CDbl(FormatNumber(mdblTotalM2MNSE + mdblRowM2MNSE, nDecimals, TriState.True))
+					mdblTotalMTMPLNSE = CDbl(FormatNumber(mdblTotalMTMPLNSE + mdblRowMTMPLNSE, nDecimals, TriState.True))
 				End If
 			End If
 		Catch ex As Exception
@@ -179,26 +179,26 @@ Partial Public Class frmListNetPosition
 	''' rather than a value left over from an earlier call.
 	''' </summary>
 	Private Sub ResetTotals()
-		큐큍 = 0
-		큐퀶 = 0
-		큐퀣 = 0
-		큐퀮 = 0
-		큐퀼 = 0
-		큐큀 = 0
-		큐퀑 = 0
-		큐큷 = 0
-		큐큩 = 0
-		큐큄 = 0
-		큐큏 = 0
-		큐퀛 = 0
-		큐퀗 = 0
-		큐큂 = 0
-		큐퀧 = 0
-		큐큖 = 0
-		큐퀁 = 0
-		큐큋 = 0
-		큐퀻 = 0
-		큐큟 = 0
+		mintRecountBuyQty = 0
+		mdblRecountBuyValue = 0
+		mintRecountSellQty = 0
+		mdblRecountSellValue = 0
+		mintRecountCFQty = 0
+		mdblRecountCFValue = 0
+		mintRecountBFQty = 0
+		mdblRecountBFValue = 0
+		mdblRecountProfitLoss = 0
+		mdblRecountM2M = 0
+		mdblRecountMTMPL = 0
+		mintRowBuyQty = 0
+		mdblRowBuyValue = 0
+		mintRowSellQty = 0
+		mdblRowSellValue = 0
+		mintRowCFQty = 0
+		mdblRowCFValue = 0
+		mdblRowProfitLoss = 0
+		mdblRowM2M = 0
+		mdblRowMTMPL = 0
 		mintTotalRowCount = 0
 		mdblTotalMTM = 0
 		mdblTotalBuyValue = 0
@@ -225,90 +225,90 @@ Partial Public Class frmListNetPosition
 			For nIndex = 0 To 퀯().GetItemCount() - 1
 				Dim lstView As InheritedVirtualListfast = 퀯()
 				objRow = lstView.GetModelObject(nIndex)
-				If Not 큐퀷 < 0 Then strExchange = lstView.GetValueOfObjectAt(objRow, 큐퀷).Trim()
-				If Not 큐큨 < 0 Then strMarketType = lstView.GetValueOfObjectAt(objRow, 큐큨).Trim()
+				If Not mshtExchangeColumnIndex < 0 Then strExchange = lstView.GetValueOfObjectAt(objRow, mshtExchangeColumnIndex).Trim()
+				If Not mshtMarketColumnIndex < 0 Then strMarketType = lstView.GetValueOfObjectAt(objRow, mshtMarketColumnIndex).Trim()
 				If strMarketType = Constants.General.MKT_CURRENCY_VALUE Then nDecimals = 4
-				If Not 큐큰 < 0 Then
-					strQty1 = lstView.GetValueOfObjectAt(objRow, 큐큰).Trim()
-					큐퀛 = Integer.Parse(CStr(IIf(strQty1.Length > 0, strQty1, 0)))
+				If Not mshtBuyQtyColumnIndex < 0 Then
+					strQty1 = lstView.GetValueOfObjectAt(objRow, mshtBuyQtyColumnIndex).Trim()
+					mintRowBuyQty = Integer.Parse(CStr(IIf(strQty1.Length > 0, strQty1, 0)))
 				End If
-				If Not 큐퀯 < 0 Then
-					strValue1 = lstView.GetValueOfObjectAt(objRow, 큐퀯).Trim()
-					큐퀗 = CDbl(IIf(strValue1.Length > 0, strValue1, 0))
+				If Not mshtBuyValueColumnIndex < 0 Then
+					strValue1 = lstView.GetValueOfObjectAt(objRow, mshtBuyValueColumnIndex).Trim()
+					mdblRowBuyValue = CDbl(IIf(strValue1.Length > 0, strValue1, 0))
 				End If
-				If Not 큐큸 < 0 Then
-					strQty2 = lstView.GetValueOfObjectAt(objRow, 큐큸).Trim()
-					큐큂 = Integer.Parse(CStr(IIf(strQty2.Length > 0, strQty2, 0)))
+				If Not mshtSellQtyColumnIndex < 0 Then
+					strQty2 = lstView.GetValueOfObjectAt(objRow, mshtSellQtyColumnIndex).Trim()
+					mintRowSellQty = Integer.Parse(CStr(IIf(strQty2.Length > 0, strQty2, 0)))
 				End If
-				If Not 큐큱 < 0 Then
-					strValue2 = lstView.GetValueOfObjectAt(objRow, 큐큱).Trim()
-					큐퀧 = CDbl(IIf(strValue2.Length > 0, strValue2, 0))
+				If Not mshtSellValueColumnIndex < 0 Then
+					strValue2 = lstView.GetValueOfObjectAt(objRow, mshtSellValueColumnIndex).Trim()
+					mdblRowSellValue = CDbl(IIf(strValue2.Length > 0, strValue2, 0))
 				End If
-				If Not 큐퀟 < 0 Then
-					strQty3 = lstView.GetValueOfObjectAt(objRow, 큐퀟).Trim()
-					큐큖 = Integer.Parse(CStr(IIf(strQty3.Length > 0, strQty3, 0)))
+				If Not mshtCFQtyColumnIndex < 0 Then
+					strQty3 = lstView.GetValueOfObjectAt(objRow, mshtCFQtyColumnIndex).Trim()
+					mintRowCFQty = Integer.Parse(CStr(IIf(strQty3.Length > 0, strQty3, 0)))
 				End If
-				If Not 큐큶 < 0 Then
-					strValue3 = lstView.GetValueOfObjectAt(objRow, 큐큶).Trim()
-					큐퀁 = CDbl(IIf(strValue3.Length > 0, strValue3, 0))
+				If Not mshtCFValueColumnIndex < 0 Then
+					strValue3 = lstView.GetValueOfObjectAt(objRow, mshtCFValueColumnIndex).Trim()
+					mdblRowCFValue = CDbl(IIf(strValue3.Length > 0, strValue3, 0))
 				End If
-				If Not 큐쿾 < 0 Then
-					strQty4 = lstView.GetValueOfObjectAt(objRow, 큐쿾).Trim()
-					큐큢 = Integer.Parse(CStr(IIf(strQty4.Length > 0, strQty4, 0)))
+				If Not mshtBFQtyColumnIndex < 0 Then
+					strQty4 = lstView.GetValueOfObjectAt(objRow, mshtBFQtyColumnIndex).Trim()
+					mintRowBFQty = Integer.Parse(CStr(IIf(strQty4.Length > 0, strQty4, 0)))
 				End If
-				If Not 큐퀔 < 0 Then
-					strValue4 = lstView.GetValueOfObjectAt(objRow, 큐퀔).Trim()
-					큐퀖 = CDbl(IIf(strValue4.Length > 0, strValue4, 0))
+				If Not mshtBFValueColumnIndex < 0 Then
+					strValue4 = lstView.GetValueOfObjectAt(objRow, mshtBFValueColumnIndex).Trim()
+					mdblRowBFValue = CDbl(IIf(strValue4.Length > 0, strValue4, 0))
 				End If
-				If Not 큐퀦 < 0 Then
-					strAmount1 = lstView.GetValueOfObjectAt(objRow, 큐퀦).Trim()
-					큐큋 = CDbl(IIf(strAmount1.Length > 0, strAmount1, 0))
+				If Not mshtProfitLossColumnIndex < 0 Then
+					strAmount1 = lstView.GetValueOfObjectAt(objRow, mshtProfitLossColumnIndex).Trim()
+					mdblRowProfitLoss = CDbl(IIf(strAmount1.Length > 0, strAmount1, 0))
 				End If
-				If Not 큐퀆 < 0 Then
-					strAmount2 = lstView.GetValueOfObjectAt(objRow, 큐퀆).Trim()
-					큐퀻 = CDbl(IIf(strAmount2.Length > 0, strAmount2, 0))
+				If Not mshtM2MColumnIndex < 0 Then
+					strAmount2 = lstView.GetValueOfObjectAt(objRow, mshtM2MColumnIndex).Trim()
+					mdblRowM2M = CDbl(IIf(strAmount2.Length > 0, strAmount2, 0))
 				End If
-				If Not 큐큎 < 0 Then
-					strAmount3 = lstView.GetValueOfObjectAt(objRow, 큐큎).Trim()
-					큐큟 = CDbl(IIf(strAmount3.Length > 0, strAmount3, 0))
+				If Not mshtMTMPLColumnIndex < 0 Then
+					strAmount3 = lstView.GetValueOfObjectAt(objRow, mshtMTMPLColumnIndex).Trim()
+					mdblRowMTMPL = CDbl(IIf(strAmount3.Length > 0, strAmount3, 0))
 				End If
 				If Global.큕.퀭.퀿큵 AndAlso strExchange = Constants.General.EX_NSE_VALUE AndAlso 퀠큋 = 3 Then
-					If Not 큐큠 < 0 Then
-						strExtra1 = lstView.GetValueOfObjectAt(objRow, 큐큠).Trim()
-						큐퀄 = CDbl(IIf(strExtra1.Length > 0, strExtra1, 0))
+					If Not mshtM2MNSEColumnIndex < 0 Then
+						strExtra1 = lstView.GetValueOfObjectAt(objRow, mshtM2MNSEColumnIndex).Trim()
+						mdblRowM2MNSE = CDbl(IIf(strExtra1.Length > 0, strExtra1, 0))
 					End If
-					If Not 큐퀓 < 0 Then
-						strExtra2 = lstView.GetValueOfObjectAt(objRow, 큐퀓).Trim()
-						큐큯 = CDbl(IIf(strExtra2.Length > 0, strExtra2, 0))
+					If Not mshtMTMPLNSEColumnIndex < 0 Then
+						strExtra2 = lstView.GetValueOfObjectAt(objRow, mshtMTMPLNSEColumnIndex).Trim()
+						mdblRowMTMPLNSE = CDbl(IIf(strExtra2.Length > 0, strExtra2, 0))
 					End If
 				End If
-				큐큍 += 큐퀛
-				큐퀶 = CDbl(FormatNumber(큐퀶 + 큐퀗, nDecimals, TriState.True))
-				큐퀣 += 큐큂
-				큐퀮 = CDbl(FormatNumber(큐퀮 + 큐퀧, nDecimals, TriState.True))
-				큐퀼 += 큐큖
-				큐큀 = CDbl(FormatNumber(큐큀 + 큐퀁, nDecimals, TriState.True))
-				큐퀑 += 큐큢
-				큐큷 = CDbl(FormatNumber(큐큷 + 큐퀖, nDecimals, TriState.True))
-				큐큩 = CDbl(FormatNumber(큐큩 + 큐큋, nDecimals, TriState.True))
-				큐큄 = CDbl(FormatNumber(큐큄 + 큐퀻, nDecimals, TriState.True))
-				큐큏 = CDbl(FormatNumber(큐큏 + 큐큟, nDecimals, TriState.True))
+				mintRecountBuyQty += mintRowBuyQty
+				mdblRecountBuyValue = CDbl(FormatNumber(mdblRecountBuyValue + mdblRowBuyValue, nDecimals, TriState.True))
+				mintRecountSellQty += mintRowSellQty
+				mdblRecountSellValue = CDbl(FormatNumber(mdblRecountSellValue + mdblRowSellValue, nDecimals, TriState.True))
+				mintRecountCFQty += mintRowCFQty
+				mdblRecountCFValue = CDbl(FormatNumber(mdblRecountCFValue + mdblRowCFValue, nDecimals, TriState.True))
+				mintRecountBFQty += mintRowBFQty
+				mdblRecountBFValue = CDbl(FormatNumber(mdblRecountBFValue + mdblRowBFValue, nDecimals, TriState.True))
+				mdblRecountProfitLoss = CDbl(FormatNumber(mdblRecountProfitLoss + mdblRowProfitLoss, nDecimals, TriState.True))
+				mdblRecountM2M = CDbl(FormatNumber(mdblRecountM2M + mdblRowM2M, nDecimals, TriState.True))
+				mdblRecountMTMPL = CDbl(FormatNumber(mdblRecountMTMPL + mdblRowMTMPL, nDecimals, TriState.True))
 				If Global.큕.퀭.퀿큵 Then
-					큐큚 = CDbl(FormatNumber(큐큚 + 큐퀄, nDecimals, TriState.True))
-					큐퀃 = CDbl(FormatNumber(큐퀃 + 큐큯, nDecimals, TriState.True))
+					mdblTotalM2MNSE = CDbl(FormatNumber(mdblTotalM2MNSE + mdblRowM2MNSE, nDecimals, TriState.True))
+					mdblTotalMTMPLNSE = CDbl(FormatNumber(mdblTotalMTMPLNSE + mdblRowMTMPLNSE, nDecimals, TriState.True))
 				End If
 				lstView = Nothing
 			Next
-			큐큵 = 퀯().GetItemCount()
-			큐큃 = 큐퀶
-			큐퀏 = 큐큍
-			큐퀐 = 큐퀣
-			큐퀵 = 큐퀮
-			' Writes 큐퀭 under the lock shared with UpdateTotalsForItem.
+			mintItemCount = 퀯().GetItemCount()
+			mdblRunningBuyValue = mdblRecountBuyValue
+			mdblRunningBuyQty = mintRecountBuyQty
+			mdblRunningSellQty = mintRecountSellQty
+			mdblRunningSellValue = mdblRecountSellValue
+			' Writes mdblRunningMTMPL under the lock shared with UpdateTotalsForItem.
 			SyncLock lObjLck
-				큐퀭 = 큐큏
+				mdblRunningMTMPL = mdblRecountMTMPL
 			End SyncLock
-			Me.큕(퀯().GetItemCount(), 큐퀶, 큐큍, 큐퀮, 큐퀣, 큐큏)
+			Me.큕(퀯().GetItemCount(), mdblRecountBuyValue, mintRecountBuyQty, mdblRecountSellValue, mintRecountSellQty, mdblRecountMTMPL)
 		Catch ex As Exception
 			Logger.WriteLog("" & ex.Message)
 		End Try
@@ -329,15 +329,15 @@ Partial Public Class frmListNetPosition
 
 	Private Sub MarkColumnsChanged(ByVal sender As Object, ByVal e As EventArgs)
 		퀯().ColumnsChanged = True
-		퀠퀼 = True
+		mblnColumnsChanged = True
 	End Sub
 
 	Private Property CurrentValue() As String
 		Get
-			Return 큐쿻
+			Return mstrCurrentValue
 		End Get
 		Set(ByVal value As String)
-			큐쿻 = value
+			mstrCurrentValue = value
 		End Set
 	End Property
 

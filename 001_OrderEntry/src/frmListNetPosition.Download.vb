@@ -132,7 +132,7 @@ Partial Public Class frmListNetPosition
         ' after the grid columns change.
         If mblnReloadColumnIndexes = True Then
 
-            Dim objListControlData As InheritedList.InheritedVirtualListfast = 퀯()
+            Dim objListControlData As InheritedList.InheritedVirtualListfast = GetNetPositionList()
             '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
             '''Initialize Column Indexes for Position Grid
             '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''

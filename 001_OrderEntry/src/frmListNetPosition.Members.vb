@@ -1125,7 +1125,7 @@ Partial Public Class frmListNetPosition
     Private ReadOnly Property 퀭 As New ToolStripStatusLabel
 
     ''' <summary>The form's list, under the name this code calls.</summary>
-    Private Function 퀯() As InheritedList.InheritedVirtualListfast
+    Private Function GetNetPositionList() As InheritedList.InheritedVirtualListfast
         Return NetPositionList
     End Function
 

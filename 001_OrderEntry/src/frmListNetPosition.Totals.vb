@@ -60,7 +60,7 @@ Partial Public Class frmListNetPosition
 			Dim strMarketType As String = ""
 			Dim strExchange As String = ""
 			Dim nDecimals As Integer = 2
-			Dim lstView As InheritedVirtualListfast = 퀯()
+			Dim lstView As InheritedVirtualListfast = GetNetPositionList()
 			objRow = lstView.GetModelObject(nIndex)
 			If objRow Is Nothing Then Exit Sub
 			' A column index below zero means the column isn't in the list, so its figure is left
@@ -138,7 +138,7 @@ Partial Public Class frmListNetPosition
 						mdblRunningMTMPL = CDbl(FormatNumber(mdblRunningMTMPL + mdblRowMTMPL, nDecimals, TriState.True))
 						dblTotal = mdblRunningMTMPL
 					End SyncLock
-					Me.큕(퀯().GetItemCount(), mdblRunningBuyValue, mdblRunningBuyQty, mdblRunningSellValue, mdblRunningSellQty, dblTotal)
+					Me.큕(GetNetPositionList().GetItemCount(), mdblRunningBuyValue, mdblRunningBuyQty, mdblRunningSellValue, mdblRunningSellQty, dblTotal)
 					dblTotal = 0
 				Else
 					mdblRunningBuyQty -= mintRowBuyQty
@@ -150,7 +150,7 @@ Partial Public Class frmListNetPosition
 					End SyncLock
 				End If
 			Else
-				mintItemCount = 퀯().GetItemCount()
+				mintItemCount = GetNetPositionList().GetItemCount()
 				mdblRunningBuyQty += mintRowBuyQty
 				mdblRunningBuyValue += mdblRowBuyValue
 				mdblRunningSellQty += mintRowSellQty
@@ -222,8 +222,8 @@ Partial Public Class frmListNetPosition
 		Dim nIndex As Integer = 0
 		Try
 			' The upper bound is read once, so rows added during the loop are not counted.
-			For nIndex = 0 To 퀯().GetItemCount() - 1
-				Dim lstView As InheritedVirtualListfast = 퀯()
+			For nIndex = 0 To GetNetPositionList().GetItemCount() - 1
+				Dim lstView As InheritedVirtualListfast = GetNetPositionList()
 				objRow = lstView.GetModelObject(nIndex)
 				If Not mshtExchangeColumnIndex < 0 Then strExchange = lstView.GetValueOfObjectAt(objRow, mshtExchangeColumnIndex).Trim()
 				If Not mshtMarketColumnIndex < 0 Then strMarketType = lstView.GetValueOfObjectAt(objRow, mshtMarketColumnIndex).Trim()
@@ -299,7 +299,7 @@ Partial Public Class frmListNetPosition
 				End If
 				lstView = Nothing
 			Next
-			mintItemCount = 퀯().GetItemCount()
+			mintItemCount = GetNetPositionList().GetItemCount()
 			mdblRunningBuyValue = mdblRecountBuyValue
 			mdblRunningBuyQty = mintRecountBuyQty
 			mdblRunningSellQty = mintRecountSellQty
@@ -308,7 +308,7 @@ Partial Public Class frmListNetPosition
 			SyncLock lObjLck
 				mdblRunningMTMPL = mdblRecountMTMPL
 			End SyncLock
-			Me.큕(퀯().GetItemCount(), mdblRecountBuyValue, mintRecountBuyQty, mdblRecountSellValue, mintRecountSellQty, mdblRecountMTMPL)
+			Me.큕(GetNetPositionList().GetItemCount(), mdblRecountBuyValue, mintRecountBuyQty, mdblRecountSellValue, mintRecountSellQty, mdblRecountMTMPL)
 		Catch ex As Exception
 			Logger.WriteLog("" & ex.Message)
 		End Try
@@ -328,7 +328,7 @@ Partial Public Class frmListNetPosition
 	End Sub
 
 	Private Sub MarkColumnsChanged(ByVal sender As Object, ByVal e As EventArgs)
-		퀯().ColumnsChanged = True
+		GetNetPositionList().ColumnsChanged = True
 		mblnColumnsChanged = True
 	End Sub
 

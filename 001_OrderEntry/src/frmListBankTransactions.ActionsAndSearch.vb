@@ -22,13 +22,13 @@ Partial Public Class frmListBankTransactions
     Private 퀡퀺 As String
 
     ''' <summary>
-    ''' Shows the shared total 퀡큏 after the TOTAL prefix, only when lvwScrips has rows. With no rows
+    ''' Shows the shared total mdecTradesTotalValue after the TOTAL prefix, only when lvwScrips has rows. With no rows
     ''' the label keeps its previous text.
     ''' </summary>
     Private Sub setTotalHoldings()
         If lvwScrips.GetItemCount > 0 Then
             If lvwScrips.GetItemCount > 0 Then
-                lblHoldingCount.Text = Constants.FunctionODNO.TOTAL & 퀡큏
+                lblHoldingCount.Text = Constants.FunctionODNO.TOTAL & mdecTradesTotalValue
             End If
         End If
     End Sub
@@ -567,10 +567,10 @@ Partial Public Class frmListBankTransactions
             If e.Control AndAlso e.KeyCode = Keys.Tab Then
                 SwitchToNextWindow(True)
             ElseIf e.KeyCode = Keys.F5 Then
-                ' 퀡퀶 is read after the toggle. When it is True, focus goes to the exchange box;
+                ' mblnSearchPanelOpen is read after the toggle. When it is True, focus goes to the exchange box;
                 ' otherwise the form is activated.
-                ToggleSearchPanel(dockmanger, 퀡퀶)
-                If 퀡퀶 Then
+                ToggleSearchPanel(dockmanger, mblnSearchPanelOpen)
+                If mblnSearchPanelOpen Then
                     ctlbank.setFocusOnExchange()
                 Else
                     Me.Activate()
@@ -587,7 +587,7 @@ Partial Public Class frmListBankTransactions
     End Sub
 
     Private Sub frmMyOrders_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
-        퀡퀶 = False
+        mblnSearchPanelOpen = False
         gInactiveForms.Remove(Me)
         UpdateWindowList(True)
     End Sub
@@ -626,16 +626,16 @@ Partial Public Class frmListBankTransactions
 
     'When you click clear search ctrlSearchParams are set to default values 
     Private Sub SetVllaueTocntrlSearchParams()
-        퀡퀛(0) = Constants.SearchConstants.PARAMEXCHANGE
-        퀡퀛(1) = Constants.SearchConstants.PARAMSEGMENT
-        퀡퀛(2) = Constants.SearchConstants.PARAMSYMBOL
-        퀡퀛(15) = Constants.SearchConstants.PARAMTOKEN
-        퀡퀛(3) = Constants.SearchConstants.PARAMMARKET
-        퀡퀛(7) = Constants.SearchConstants.PARAMUSER
-        퀡퀛(8) = Constants.SearchConstants.PARAMACCOUNT
-        퀡퀛(14) = Constants.OrderBean.f_Status
-        퀡퀛(18) = FunctionODNO.PARAMTOTALQTY
-        퀡퀛(19) = FunctionODNO.PARAMFILLQTY
+        marrstrSearchParamNames(0) = Constants.SearchConstants.PARAMEXCHANGE
+        marrstrSearchParamNames(1) = Constants.SearchConstants.PARAMSEGMENT
+        marrstrSearchParamNames(2) = Constants.SearchConstants.PARAMSYMBOL
+        marrstrSearchParamNames(15) = Constants.SearchConstants.PARAMTOKEN
+        marrstrSearchParamNames(3) = Constants.SearchConstants.PARAMMARKET
+        marrstrSearchParamNames(7) = Constants.SearchConstants.PARAMUSER
+        marrstrSearchParamNames(8) = Constants.SearchConstants.PARAMACCOUNT
+        marrstrSearchParamNames(14) = Constants.OrderBean.f_Status
+        marrstrSearchParamNames(18) = FunctionODNO.PARAMTOTALQTY
+        marrstrSearchParamNames(19) = FunctionODNO.PARAMFILLQTY
     End Sub
 
     Private Sub FillInSearchParams(Optional ByVal valueClickedSymb As String = "",
@@ -692,7 +692,7 @@ Partial Public Class frmListBankTransactions
                                      CStr(ctlbank.SelectedLongExpiryDate), FunctionODNO.EMPTY, FunctionODNO.EMPTY, FunctionODNO.EMPTY)
 
         End If
-        퀡퀗(7) = CStr(gUserInfo.UserId)
+        marrstrSearchParamValues(7) = CStr(gUserInfo.UserId)
         퀡퀁(7) = CStr(gUserInfo.UserId)
 
     End Sub
@@ -719,20 +719,20 @@ Partial Public Class frmListBankTransactions
                                          Optional ByVal stdOrderId As String = "",
                                          Optional ByVal stdOrderType As String = "")
         ''Get all the values for the Params 
-        퀡큍(0) = ctlbank.selectedExchange
-        퀡큍(1) = ctlbank.SelectedAccount
-        퀡큍(2) = ctlbank.SelectedSymbol
-        퀡큍(3) = ctlbank.SelectedDisplayExpiryDate
-        퀡큍(4) = ctlbank.SelectedDisplayStrikePrice
-        퀡큍(5) = ctlbank.selectedSegment
-        퀡큍(6) = ctlbank.selectedMarket
-        퀡큍(7) = ctlbank.SelectedOptionType
+        marrstrSelectedFilters(0) = ctlbank.selectedExchange
+        marrstrSelectedFilters(1) = ctlbank.SelectedAccount
+        marrstrSelectedFilters(2) = ctlbank.SelectedSymbol
+        marrstrSelectedFilters(3) = ctlbank.SelectedDisplayExpiryDate
+        marrstrSelectedFilters(4) = ctlbank.SelectedDisplayStrikePrice
+        marrstrSelectedFilters(5) = ctlbank.selectedSegment
+        marrstrSelectedFilters(6) = ctlbank.selectedMarket
+        marrstrSelectedFilters(7) = ctlbank.SelectedOptionType
 
-        ' Every slot of 퀡퀗 is reset before being filled, so no value from an earlier search
+        ' Every slot of marrstrSearchParamValues is reset before being filled, so no value from an earlier search
         ' carries over. A slot left unassigned below stays at FunctionODNO.EMPTY, for example slot
         ' 16 when the expiry is zero or slot 20 when the strike is the all value.
-        For intNoOfItems As Integer = 0 To (퀡퀗.Length - 1)
-            퀡퀗(intNoOfItems) = FunctionODNO.EMPTY
+        For intNoOfItems As Integer = 0 To (marrstrSearchParamValues.Length - 1)
+            marrstrSearchParamValues(intNoOfItems) = FunctionODNO.EMPTY
         Next
         ' A blank group or aggregate falls back to PARAMDEFAULTGROUP or TEMPAGGREGATE.
         If ((stdGroup Is Nothing) OrElse (stdGroup.Trim.Length = 0)) Then
@@ -743,23 +743,23 @@ Partial Public Class frmListBankTransactions
         End If
 
         ' Because of the reset above, this test always ends with slot 0 holding stdExchange.
-        If (퀡퀗(0) IsNot Nothing) Then
-            If (퀡퀗(0).Length = 0) Then
-                퀡퀗(0) = stdExchange
+        If (marrstrSearchParamValues(0) IsNot Nothing) Then
+            If (marrstrSearchParamValues(0).Length = 0) Then
+                marrstrSearchParamValues(0) = stdExchange
             End If
         Else
-            퀡퀗(0) = stdExchange
+            marrstrSearchParamValues(0) = stdExchange
         End If
 
-        퀡퀗(1) = stdSeg
-        퀡퀗(2) = stdSymbol
-        퀡퀗(15) = stdAuthorizedBy
-        퀡퀗(3) = stdMkt
-        퀡퀗(4) = stdSeries
-        퀡퀗(5) = stdProduct
+        marrstrSearchParamValues(1) = stdSeg
+        marrstrSearchParamValues(2) = stdSymbol
+        marrstrSearchParamValues(15) = stdAuthorizedBy
+        marrstrSearchParamValues(3) = stdMkt
+        marrstrSearchParamValues(4) = stdSeries
+        marrstrSearchParamValues(5) = stdProduct
         ' The strike price is kept only when it is neither the all value nor the all key.
         If (stdStrikePrice IsNot Nothing AndAlso stdStrikePrice <> FunctionODNO.PARAMALL_VALUE AndAlso stdStrikePrice <> PARAMALL_KEY_KEY) Then
-            퀡퀗(20) = stdStrikePrice
+            marrstrSearchParamValues(20) = stdStrikePrice
         End If
         ' With a back-office or client connection, a non-blank account becomes a user id. That is
         ' the logged-in user's own id when there are no sub-users, otherwise the id looked up for
@@ -767,47 +767,47 @@ Partial Public Class frmListBankTransactions
         If (HaveBackOfficeConn) OrElse (IntoMSClientConnStatusForCurrentLoggedInUser) Then
             If (stdUser IsNot Nothing) AndAlso (stdUser.Trim.Length > 0) Then
                 If Not gUserInfo.HasSubUsers Then
-                    퀡퀗(8) = CStr(gUserInfo.UserId)
+                    marrstrSearchParamValues(8) = CStr(gUserInfo.UserId)
                 Else
-                    퀡퀗(8) = ZALRORO.User.GetUserId(stdUser)
+                    marrstrSearchParamValues(8) = ZALRORO.User.GetUserId(stdUser)
                 End If
             End If
         Else
-            If (퀡퀗(8) IsNot Nothing) Then
-                If (퀡퀗(8).Length = 0) Then
-                    퀡퀗(8) = stdUser
+            If (marrstrSearchParamValues(8) IsNot Nothing) Then
+                If (marrstrSearchParamValues(8).Length = 0) Then
+                    marrstrSearchParamValues(8) = stdUser
                 End If
             Else
                 ' An account equal to GetofUserId is sent as the login id instead of the account
                 ' text.
                 If (stdUser IsNot Nothing) AndAlso (stdUser.Trim.Length > 0) AndAlso (stdUser = GetofUserId) Then
-                    퀡퀗(8) = gUserInfo.UserLoginId
+                    marrstrSearchParamValues(8) = gUserInfo.UserLoginId
                 Else
-                    퀡퀗(8) = stdUser
+                    marrstrSearchParamValues(8) = stdUser
                 End If
             End If
         End If
 
-        퀡퀗(9) = stdDay
-        퀡퀗(10) = stdBuySell
-        퀡퀗(11) = stdGroup
-        퀡퀗(12) = stdTrType
-        퀡퀗(13) = stdAgg
-        퀡퀗(14) = stdStatus
+        marrstrSearchParamValues(9) = stdDay
+        marrstrSearchParamValues(10) = stdBuySell
+        marrstrSearchParamValues(11) = stdGroup
+        marrstrSearchParamValues(12) = stdTrType
+        marrstrSearchParamValues(13) = stdAgg
+        marrstrSearchParamValues(14) = stdStatus
         ' stdLongExpiryDate must convert with CDbl, and a non-numeric string throws here. A value
         ' of zero leaves slot 16 unset.
         If Not CDbl(stdLongExpiryDate) = 0 Then
-            퀡퀗(16) = stdLongExpiryDate
+            marrstrSearchParamValues(16) = stdLongExpiryDate
         End If
-        퀡퀗(17) = stdSerialNo
-        퀡퀗(7) = CStr(gUserInfo.UserId)
+        marrstrSearchParamValues(17) = stdSerialNo
+        marrstrSearchParamValues(7) = CStr(gUserInfo.UserId)
         ' stdOrderId and stdOrderType must not be Nothing, since Trim is called on them. The ""
         ' defaults meet this.
         If stdOrderId.Trim.Length > 0 Then
-            퀡퀗(18) = stdOrderId
+            marrstrSearchParamValues(18) = stdOrderId
         End If
         If stdOrderType.Trim.Length > 0 Then
-            퀡퀗(19) = stdOrderType
+            marrstrSearchParamValues(19) = stdOrderType
         End If
     End Sub
 

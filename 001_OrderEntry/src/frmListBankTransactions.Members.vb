@@ -12,7 +12,7 @@ Partial Public Class frmListBankTransactions
         ' The request's names and values (the search parameters, then the two slots that the
         ' program's request routine fills with the session's key), the filters last asked for and
         ' the book types of the order book whose screen this one copies.
-        ReDim 퀡퀛(22) : ReDim 퀡퀗(22) : ReDim 퀡퀁(22) : ReDim 퀡큍(7)
+        ReDim marrstrSearchParamNames(22) : ReDim marrstrSearchParamValues(22) : ReDim 퀡퀁(22) : ReDim marrstrSelectedFilters(7)
         mStrBookType = New String(,) {{Constants.General.FILTER_ANY_VALUE, Constants.General.ALL}, {Constants.General.ORDER_TYPE_RL_SEARCH_STATUS_VALUE, Constants.General.ORDER_TYPE_RL}, {Constants.General.ORDER_TYPE_SL_SEARCH_STATUS_VALUE, Constants.General.ORDER_TYPE_SL}}
         AddHandler MyBase.Load, AddressOf frmListTransactions_Load
     End Sub

@@ -25,9 +25,9 @@ Partial Public Class frmListBankTransactions
     ''' Shared fields hold one value for every open instance of this form, so all instances report
     ''' the same totals.
     ''' </summary>
-    Private Shared 퀡퀮 As Long
-    Private Shared 퀡큩 As Long
-    Private Shared 퀡큄 As Decimal
+    Private Shared mlngTotalQty As Long
+    Private Shared mlngTotalPendingQty As Long
+    Private Shared mdecTotalValue As Decimal
 
 #End Region
 
@@ -266,10 +266,10 @@ Partial Public Class frmListBankTransactions
     End Sub
 
     ''' <summary>
-    ''' Returns True when the filters held in 퀡큍 do not already cover the given contract, which
+    ''' Returns True when the filters held in marrstrSelectedFilters do not already cover the given contract, which
     ''' makes the caller clear and reload the list. False means the open screen is reused as it is.
     ''' Slots 0, 2, 3, 4, 5, 6 and 7 are compared against the exchange, symbol, expiry, instrument
-    ''' segment, strike, market string and option type. 퀡큍 must hold at least eight elements.
+    ''' segment, strike, market string and option type. marrstrSelectedFilters must hold at least eight elements.
     ''' </summary>
     Private Function IsDublicateScreenOpened(ByRef pobjScript As IScript) As Boolean
         Dim blnResult As Boolean = False
@@ -286,25 +286,25 @@ Partial Public Class frmListBankTransactions
 
             ' With no exchange, market or symbol filter there is nothing to compare against, so
             ' the screen is always reloaded.
-            If String.IsNullOrWhiteSpace(퀡큍(0)) AndAlso String.IsNullOrWhiteSpace(퀡큍(6)) AndAlso String.IsNullOrWhiteSpace(퀡큍(2)) Then
+            If String.IsNullOrWhiteSpace(marrstrSelectedFilters(0)) AndAlso String.IsNullOrWhiteSpace(marrstrSelectedFilters(6)) AndAlso String.IsNullOrWhiteSpace(marrstrSelectedFilters(2)) Then
                 blnResult = True
-            ElseIf UCase(퀡큍(0)) = Constants.General.ALL_EXCHANGE AndAlso UCase(퀡큍(6)) = Constants.General.ALL_SEGMENT AndAlso 퀡큍(2).Trim.Length = 0 AndAlso        'Symbol is Empty
+            ElseIf UCase(marrstrSelectedFilters(0)) = Constants.General.ALL_EXCHANGE AndAlso UCase(marrstrSelectedFilters(6)) = Constants.General.ALL_SEGMENT AndAlso marrstrSelectedFilters(2).Trim.Length = 0 AndAlso        'Symbol is Empty
                     pobjScript IsNot Nothing Then
                 blnResult = True
-            ElseIf 퀡큍(0) IsNot Nothing AndAlso 퀡큍(0).Trim.Length > Constants.General.ZERO AndAlso      'Input is exchange
-                       UCase(퀡큍(0)) <> Constants.General.ALL_EXCHANGE AndAlso
-                       (strExchange) <> 퀡큍(0).Trim.ToUpper Then 'Exchange is other than selected in current screen.
+            ElseIf marrstrSelectedFilters(0) IsNot Nothing AndAlso marrstrSelectedFilters(0).Trim.Length > Constants.General.ZERO AndAlso      'Input is exchange
+                       UCase(marrstrSelectedFilters(0)) <> Constants.General.ALL_EXCHANGE AndAlso
+                       (strExchange) <> marrstrSelectedFilters(0).Trim.ToUpper Then 'Exchange is other than selected in current screen.
                 blnResult = True
-            ElseIf 퀡큍(2) IsNot Nothing AndAlso 퀡큍(2).Trim.Length > Constants.General.ZERO AndAlso      'Input is symbol
+            ElseIf marrstrSelectedFilters(2) IsNot Nothing AndAlso marrstrSelectedFilters(2).Trim.Length > Constants.General.ZERO AndAlso      'Input is symbol
                        pobjScript IsNot Nothing Then
                 ' Commodity contracts need an exact symbol match. Other markets accept a
                 ' substring, so a filter of "ABC" keeps a contract whose symbol is "ABCD".
                 If pobjScript.MarketId = Constants.General.MKT_COMMODITIES_VALUE Then                             'Commodity Homogeneous Token - Search Based on Contract Description
-                    If Not pobjScript.Symbol.Trim.ToUpper = 퀡큍(2).Trim.ToUpper Then
+                    If Not pobjScript.Symbol.Trim.ToUpper = marrstrSelectedFilters(2).Trim.ToUpper Then
                         blnResult = True
                     End If
                 Else
-                    If pobjScript.Symbol.Trim.ToUpper.IndexOf(퀡큍(2).Trim.ToUpper) = -1 Then 'Symbol other than selected in current screen. 
+                    If pobjScript.Symbol.Trim.ToUpper.IndexOf(marrstrSelectedFilters(2).Trim.ToUpper) = -1 Then 'Symbol other than selected in current screen. 
                         blnResult = True
                     End If
                 End If
@@ -312,34 +312,34 @@ Partial Public Class frmListBankTransactions
             ' This second chain runs even when the first already matched. An empty symbol slot
             ' forces a reload whenever the contract has a symbol, and then the derivative checks
             ' below are skipped.
-            If 퀡큍(2) IsNot Nothing AndAlso 퀡큍(2).Trim.Length = Constants.General.ZERO AndAlso
+            If marrstrSelectedFilters(2) IsNot Nothing AndAlso marrstrSelectedFilters(2).Trim.Length = Constants.General.ZERO AndAlso
                    pobjScript IsNot Nothing AndAlso pobjScript.Symbol.Trim.Length > Constants.General.ZERO Then
                 blnResult = True
-            ElseIf 퀡큍(6) IsNot Nothing AndAlso 퀡큍(6).Trim.Length > Constants.General.ZERO AndAlso     'Input is segment
-                       UCase(퀡큍(6)) <> Constants.General.ALL_SEGMENT AndAlso
-                       (strSegment.Trim.ToUpper) <> 퀡큍(6).Trim.ToUpper Then 'Segment other than selected in current screen. 
+            ElseIf marrstrSelectedFilters(6) IsNot Nothing AndAlso marrstrSelectedFilters(6).Trim.Length > Constants.General.ZERO AndAlso     'Input is segment
+                       UCase(marrstrSelectedFilters(6)) <> Constants.General.ALL_SEGMENT AndAlso
+                       (strSegment.Trim.ToUpper) <> marrstrSelectedFilters(6).Trim.ToUpper Then 'Segment other than selected in current screen. 
                 blnResult = True
             ElseIf pobjScript IsNot Nothing AndAlso pobjScript.MarketId > Constants.General.MKT_EQUITY_VALUE Then 'Input is Derivative
                 Dim objDerivativeScript As ContractBase = pobjScript
-                If 퀡큍(3) IsNot Nothing AndAlso 퀡큍(3).Trim.Length > Constants.General.ZERO AndAlso
-                       (objDerivativeScript.DisplayExpiryDate.Trim.ToUpper) <> 퀡큍(3).Trim.ToUpper Then  'Expiry other than selected in current screen.
+                If marrstrSelectedFilters(3) IsNot Nothing AndAlso marrstrSelectedFilters(3).Trim.Length > Constants.General.ZERO AndAlso
+                       (objDerivativeScript.DisplayExpiryDate.Trim.ToUpper) <> marrstrSelectedFilters(3).Trim.ToUpper Then  'Expiry other than selected in current screen.
                     blnResult = True
                 End If
-                If 퀡큍(5) IsNot Nothing AndAlso 퀡큍(5).Trim.Length > Constants.General.ZERO AndAlso
-                       UCase(퀡큍(5)) <> Constants.General.ALL_SEGMENT AndAlso
-                       FastTrade.UtilityEMS.GetSegmentString(Utilities.UtilitiesHelper.UtilityEMS.GetSegmentIDBasedonInstrument(objDerivativeScript.InstrumentName, Constants.General.SEGMENT_NONE, Constants.General.EMPTY)).ToString.Trim.ToUpper <> 퀡큍(5).Trim.ToUpper Then
+                If marrstrSelectedFilters(5) IsNot Nothing AndAlso marrstrSelectedFilters(5).Trim.Length > Constants.General.ZERO AndAlso
+                       UCase(marrstrSelectedFilters(5)) <> Constants.General.ALL_SEGMENT AndAlso
+                       FastTrade.UtilityEMS.GetSegmentString(Utilities.UtilitiesHelper.UtilityEMS.GetSegmentIDBasedonInstrument(objDerivativeScript.InstrumentName, Constants.General.SEGMENT_NONE, Constants.General.EMPTY)).ToString.Trim.ToUpper <> marrstrSelectedFilters(5).Trim.ToUpper Then
                     blnResult = True
                 End If
                 ' The strike is compared only when the filter slot is numeric. A non-numeric
                 ' strike filter is ignored.
-                If 퀡큍(4) IsNot Nothing AndAlso 퀡큍(4).Trim.Length > Constants.General.ZERO AndAlso IsNumeric(퀡큍(4)) Then
-                    If Not (objDerivativeScript.DisplayStrikePrice.ToString.Trim.ToUpper) = CDec(퀡큍(4).Trim.ToUpper) Then               'Strike other than selected in current screen.
+                If marrstrSelectedFilters(4) IsNot Nothing AndAlso marrstrSelectedFilters(4).Trim.Length > Constants.General.ZERO AndAlso IsNumeric(marrstrSelectedFilters(4)) Then
+                    If Not (objDerivativeScript.DisplayStrikePrice.ToString.Trim.ToUpper) = CDec(marrstrSelectedFilters(4).Trim.ToUpper) Then               'Strike other than selected in current screen.
                         blnResult = True
                     End If
                 End If
-                If 퀡큍(7) IsNot Nothing AndAlso 퀡큍(7).Trim.Length > Constants.General.ZERO AndAlso
+                If marrstrSelectedFilters(7) IsNot Nothing AndAlso marrstrSelectedFilters(7).Trim.Length > Constants.General.ZERO AndAlso
                      Not String.IsNullOrWhiteSpace(objDerivativeScript.OptionType) AndAlso
-                       Not (퀡큍(7).Trim.StartsWith(objDerivativeScript.OptionType.ToCharArray()(0))) Then       'Option Type other than selected in current screen.
+                       Not (marrstrSelectedFilters(7).Trim.StartsWith(objDerivativeScript.OptionType.ToCharArray()(0))) Then       'Option Type other than selected in current screen.
                     blnResult = True
                 End If
             End If
@@ -349,7 +349,7 @@ Partial Public Class frmListBankTransactions
             Infrastructure.Logger.WriteLog(PlaceLog(842) + Ex.Message)
         End Try
 
-        ' Any exception, including a missing or short 퀡큍, ends here, so the open screen is reused
+        ' Any exception, including a missing or short marrstrSelectedFilters, ends here, so the open screen is reused
         ' rather than reloaded.
         Return False
 
@@ -445,8 +445,8 @@ Partial Public Class frmListBankTransactions
                             ' empty string.
                             If CombinedListView.GetItemCount > Constants.General.ZERO Then
 
-                                If 퀡퀨 >= Constants.General.ZERO Then
-                                    objValue = 퀡퀮
+                                If mshtTotalQtyColumnIndex >= Constants.General.ZERO Then
+                                    objValue = mlngTotalQty
                                 Else
                                     objValue = Constants.General.EMPTY
                                 End If
@@ -461,8 +461,8 @@ Partial Public Class frmListBankTransactions
 
                             If CombinedListView.GetItemCount > Constants.General.ZERO Then
 
-                                If 퀡퀾 >= Constants.General.ZERO Then
-                                    objValue = 퀡큩
+                                If mshtTotalPendingQtyColumnIndex >= Constants.General.ZERO Then
+                                    objValue = mlngTotalPendingQty
                                 Else
                                     objValue = Constants.General.EMPTY
                                 End If
@@ -478,8 +478,8 @@ Partial Public Class frmListBankTransactions
 
                             If CombinedListView.GetItemCount > Constants.General.ZERO Then
 
-                                If 퀡큀 >= Constants.General.ZERO Then
-                                    objValue = 퀡큄
+                                If mshtTotalValueColumnIndex >= Constants.General.ZERO Then
+                                    objValue = mdecTotalValue
                                 Else
                                     objValue = Constants.General.EMPTY
                                 End If

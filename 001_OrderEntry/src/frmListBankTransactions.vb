@@ -9,47 +9,47 @@ Partial Public Class frmListBankTransactions
     Inherits GUI.cmpForm
     Implements IBaseForm
 
-    Private 퀡퀛() As String
-    Private 퀡퀗() As String
+    Private marrstrSearchParamNames() As String
+    Private marrstrSearchParamValues() As String
     Public Event ResendTransEvent As ResendTransEventEventHandler
     Private mobjOrderScreenSQL As LocalDb.ScreenSQL
     Private mobjTradeScreenSQL As LocalDb.ScreenSQL
     ''' <summary>The status filter's codes and texts, those of the order book whose screen this one copies.</summary>
     Public mStrStatus(,) As String = {{Constants.General.FILTER_ANY_VALUE, Constants.General.ALL}, {"1", "PENDING"}, {"2", "PART TRADED"}, {"3", "TRADED"}, {"4", "REJECTED"}, {"5", "CANCELLED"}}
-    Private 퀡퀻 As Boolean
-    Private 퀡큟 As Boolean
+    Private mblnDockSearchPanelLeft As Boolean
+    Private mblnLoaded As Boolean
 #Region "ZALRORO Binding Function "
 
     ''' <summary>
     ''' Shared maps from upper-cased column name to field position in a record, one for the order
     ''' list and one for the trades list. All instances use the same maps.
     ''' </summary>
-    Private Shared 퀡퀱 As System.Collections.Hashtable
-    Private Shared 퀡퀄 As System.Collections.Hashtable
+    Private Shared mobjOrderLocationHash As System.Collections.Hashtable
+    Private Shared mobjTradeLocationHash As System.Collections.Hashtable
 
     Private 퀡큯 As Dictionary(Of String, RecordSplitter.RecordHelper)
 
     Public Shared ReadOnly Property OrderLocationHash() As System.Collections.Hashtable
         Get
-            Return 퀡퀱
+            Return mobjOrderLocationHash
         End Get
     End Property
 
     Public Shared ReadOnly Property TradeLocationHash() As System.Collections.Hashtable
         Get
-            Return 퀡퀄
+            Return mobjTradeLocationHash
         End Get
     End Property
 
     Private 퀡큇 As Boolean
 
-    Private 퀡큍() As String
+    Private marrstrSelectedFilters() As String
 
-    Private 퀡퀶 As Boolean
+    Private mblnSearchPanelOpen As Boolean
     Private 퀡큚 As Short
     Private 퀡퀃 As Short
     Private 퀡퀼 As Short
-    Private 퀡큀 As Short
+    Private mshtTotalValueColumnIndex As Short
     Private 퀡퀑 As Short
     Private 퀡큷 As Short
     Private 퀡큑 As Short
@@ -60,8 +60,8 @@ Partial Public Class frmListBankTransactions
     Private 퀡퀢 As Short
     Private 퀡퀊 As Short
     Private 퀡퀥 As Short
-    Private 퀡퀨 As Short
-    Private 퀡퀾 As Short
+    Private mshtTotalQtyColumnIndex As Short
+    Private mshtTotalPendingQtyColumnIndex As Short
     Private 퀡큥 As String
     Private 퀡큁 As Boolean
 
@@ -74,7 +74,7 @@ Partial Public Class frmListBankTransactions
     ''' <summary>
     ''' Shared, so the running total is a single value for every open instance of this form.
     ''' </summary>
-    Private Shared 퀡큏 As Decimal
+    Private Shared mdecTradesTotalValue As Decimal
 
     ''' <summary>
     ''' The cached positions stay valid only until the columns of the list change.
@@ -82,9 +82,9 @@ Partial Public Class frmListBankTransactions
     Private Sub SetColumnIndexes()
         Dim lobjList As InheritedList.InheritedVirtualListfast = lvBankTrans
         퀡큧 = CType(lobjList.GetColumnIndex(a.fn.퀦큥()), Short)
-        퀡큀 = CType(lobjList.GetColumnIndex(CType(MyBase.GetValue(KeyMaps.KeyMapConstants.TOTALVALUE, a.fn.퀈()), KeyMaps.FormColumnMap).ActualColumnName), Short)
-        퀡퀨 = CType(lobjList.GetColumnIndex(CType(MyBase.GetValue(KeyMaps.KeyMapConstants.TOTALQTY, a.fn.퀈()), KeyMaps.FormColumnMap).ActualColumnName), Short)
-        퀡퀾 = CType(lobjList.GetColumnIndex(CType(MyBase.GetValue(KeyMaps.KeyMapConstants.TOTALPENDINGQTY, a.fn.퀈()), KeyMaps.FormColumnMap).ActualColumnName), Short)
+        mshtTotalValueColumnIndex = CType(lobjList.GetColumnIndex(CType(MyBase.GetValue(KeyMaps.KeyMapConstants.TOTALVALUE, a.fn.퀈()), KeyMaps.FormColumnMap).ActualColumnName), Short)
+        mshtTotalQtyColumnIndex = CType(lobjList.GetColumnIndex(CType(MyBase.GetValue(KeyMaps.KeyMapConstants.TOTALQTY, a.fn.퀈()), KeyMaps.FormColumnMap).ActualColumnName), Short)
+        mshtTotalPendingQtyColumnIndex = CType(lobjList.GetColumnIndex(CType(MyBase.GetValue(KeyMaps.KeyMapConstants.TOTALPENDINGQTY, a.fn.퀈()), KeyMaps.FormColumnMap).ActualColumnName), Short)
         퀡큚 = CType(lobjList.GetColumnIndex(a.fn.큢()), Short)
         퀡퀃 = CType(lobjList.GetColumnIndex(a.fn.퀦퀇()), Short)
         퀡퀼 = CType(lobjList.GetColumnIndex(a.fn.퀐퀶()), Short)
@@ -128,10 +128,10 @@ Partial Public Class frmListBankTransactions
 
     Public Property DockSearchPanelLeft() As Boolean
         Get
-            Return 퀡퀻
+            Return mblnDockSearchPanelLeft
         End Get
         Set(ByVal value As Boolean)
-            퀡퀻 = value
+            mblnDockSearchPanelLeft = value
         End Set
     End Property
 
@@ -239,9 +239,9 @@ Partial Public Class frmListBankTransactions
                 Logger.WriteLog(a.fn.퀝퀶() + ex.Message)
             End Try
             lobjAppSettingsReader = Nothing
-            퀡큟 = True
+            mblnLoaded = True
             SetVllaueTocntrlSearchParams()
-            If Not Global.큕.퀭.gblnDefaultOpenSearchPanelInBooksSetting Then Global.큕.퀭.큕(dockmanger, 퀡퀶)
+            If Not Global.큕.퀭.gblnDefaultOpenSearchPanelInBooksSetting Then Global.큕.퀭.큕(dockmanger, mblnSearchPanelOpen)
 
         Catch ex As Exception
             Logger.WriteLog(a.fn.퀝퀣() + ex.Message)
@@ -300,7 +300,7 @@ Partial Public Class frmListBankTransactions
                           ByVal pstrOrdTrnsCd As String, _
                           ByVal pobjRecordHelper As RecordSplitter.RecordHelper)
         ' The flag is set at the end of Load. While it is False the call is dropped, not queued.
-        If 퀡큟 = True Then
+        If mblnLoaded = True Then
             ' The caller is blocked, polling every 5 ms, until the UI thread has run this same
             ' method; EndInvoke then rethrows any exception raised there. It must not be called
             ' from a thread the UI thread is waiting on, since the poll would not end.
@@ -347,10 +347,10 @@ Partial Public Class frmListBankTransactions
                             If Global.큕.퀭.gblnUseRequestCache Then
                                 Dim lobjOCI As Global.큕.퀭.ep = BuildCacheInfo()
                                 If Not Global.큕.퀭.큕(lobjOCI) Then
-                                    SendRequest(Constants.BankTrans.URL_LIST_BANK_TRANSACTIONS, 퀡퀛, 퀡퀗, False, a.fn.퀈(), pstrOrdNum)
+                                    SendRequest(Constants.BankTrans.URL_LIST_BANK_TRANSACTIONS, marrstrSearchParamNames, marrstrSearchParamValues, False, a.fn.퀈(), pstrOrdNum)
                                 End If
                             Else   'Else part added for Integration Option in Windows 
-                                SendRequest(Constants.BankTrans.URL_LIST_BANK_TRANSACTIONS, 퀡퀛, 퀡퀗, False, a.fn.퀈(), pstrOrdNum)
+                                SendRequest(Constants.BankTrans.URL_LIST_BANK_TRANSACTIONS, marrstrSearchParamNames, marrstrSearchParamValues, False, a.fn.퀈(), pstrOrdNum)
                             End If
                         End If
                     Else
@@ -384,18 +384,18 @@ Partial Public Class frmListBankTransactions
     Private Function BuildCacheInfo() As Global.큕.퀭.ep
         Dim lobjOCI As New Global.큕.퀭.ep
         lobjOCI.큕 = Constants.ScreenConstants.SCREEN_LIST_ORDER
-        ' 퀡퀗 must hold at least 20 elements. A shorter or missing array throws here, and since
+        ' marrstrSearchParamValues must hold at least 20 elements. A shorter or missing array throws here, and since
         ' ListPayments has no Try, the exception reaches its caller.
-        lobjOCI.퀫 = 퀡퀗(0)
-        lobjOCI.퀈 = 퀡퀗(1)
-        lobjOCI.퀀 = 퀡퀗(2)
-        lobjOCI.퀘 = 퀡퀗(3)
-        lobjOCI.큃 = 퀡퀗(8)
+        lobjOCI.퀫 = marrstrSearchParamValues(0)
+        lobjOCI.퀈 = marrstrSearchParamValues(1)
+        lobjOCI.퀀 = marrstrSearchParamValues(2)
+        lobjOCI.퀘 = marrstrSearchParamValues(3)
+        lobjOCI.큃 = marrstrSearchParamValues(8)
         lobjOCI.퀵 = CStr(Global.큕.퀭.gobjSessionLoginDetails.UserId)
-        lobjOCI.퀭 = 퀡퀗(14)
-        lobjOCI.쿼 = 퀡퀗(15)
-        lobjOCI.큨 = 퀡퀗(18)
-        lobjOCI.큜 = 퀡퀗(19)
+        lobjOCI.퀭 = marrstrSearchParamValues(14)
+        lobjOCI.쿼 = marrstrSearchParamValues(15)
+        lobjOCI.큨 = marrstrSearchParamValues(18)
+        lobjOCI.큜 = marrstrSearchParamValues(19)
         Return lobjOCI
     End Function
 
@@ -422,7 +422,7 @@ Partial Public Class frmListBankTransactions
                     If mobjOrderScreenSQL Is Nothing Then
                         mobjOrderScreenSQL = New LocalDb.ScreenSQL(Global.큕.퀭.gobjSessionLoginDetails.UserId, Constants.ScreenConstants.SCREEN_LIST_ORDER, Global.큕.퀭.gobjScreensSqlConn, Global.큕.퀭.gobjUserSettingsSqlConn)
                         AddHandler mobjOrderScreenSQL.GetDatabaseConnection, AddressOf Me.GetLocalDbReference
-                        mobjOrderScreenSQL.NameLocationMap = 퀡퀱 'Note: At the time of initializing we need to sent NameLocationMap for both the cases. If Security has same Location , then ImportBook for Security can by pass
+                        mobjOrderScreenSQL.NameLocationMap = mobjOrderLocationHash 'Note: At the time of initializing we need to sent NameLocationMap for both the cases. If Security has same Location , then ImportBook for Security can by pass
                     End If
                 End If
                 If pblnClearOrderList = True Then
@@ -475,24 +475,24 @@ Partial Public Class frmListBankTransactions
                                 RefreshGrid(lstrCurrentRecord, pstrOrdNum, pstrOrdTrnsCd, Nothing)
                                 Try
                                     Logger.WriteLog(a.fn.퀝큏)
-                                    ' 퀡큍 needs at least five elements. A shorter array is only
+                                    ' marrstrSelectedFilters needs at least five elements. A shorter array is only
                                     ' logged here.
-                                    Logger.WriteLog(a.fn.퀝큚 + 퀡큍(0))
-                                    Logger.WriteLog(a.fn.퀝퀃 + 퀡큍(1))
-                                    Logger.WriteLog(a.fn.퀝퀼 + 퀡큍(2))
-                                    Logger.WriteLog(a.fn.퀝큀 + 퀡큍(3))
-                                    Logger.WriteLog(a.fn.퀝퀑 + 퀡큍(4))
+                                    Logger.WriteLog(a.fn.퀝큚 + marrstrSelectedFilters(0))
+                                    Logger.WriteLog(a.fn.퀝퀃 + marrstrSelectedFilters(1))
+                                    Logger.WriteLog(a.fn.퀝퀼 + marrstrSelectedFilters(2))
+                                    Logger.WriteLog(a.fn.퀝큀 + marrstrSelectedFilters(3))
+                                    Logger.WriteLog(a.fn.퀝퀑 + marrstrSelectedFilters(4))
                                 Catch oExcp As Exception
                                     Logger.WriteLog(a.fn.퀝큏 + oExcp.Message)
                                 End Try
                             Else
                                 Try
                                     Logger.WriteLog(a.fn.퀝큷)
-                                    Logger.WriteLog(a.fn.퀝큑 + 퀡큍(0))
-                                    Logger.WriteLog(a.fn.퀝퀩 + 퀡큍(1))
-                                    Logger.WriteLog(a.fn.퀝큧 + 퀡큍(2))
-                                    Logger.WriteLog(a.fn.퀝큫 + 퀡큍(3))
-                                    Logger.WriteLog(a.fn.퀝퀪 + 퀡큍(4))
+                                    Logger.WriteLog(a.fn.퀝큑 + marrstrSelectedFilters(0))
+                                    Logger.WriteLog(a.fn.퀝퀩 + marrstrSelectedFilters(1))
+                                    Logger.WriteLog(a.fn.퀝큧 + marrstrSelectedFilters(2))
+                                    Logger.WriteLog(a.fn.퀝큫 + marrstrSelectedFilters(3))
+                                    Logger.WriteLog(a.fn.퀝퀪 + marrstrSelectedFilters(4))
                                 Catch oExcp As Exception
                                     Logger.WriteLog(a.fn.퀝큷 + oExcp.Message)
                                 End Try
@@ -518,7 +518,7 @@ Partial Public Class frmListBankTransactions
                     If mobjTradeScreenSQL Is Nothing Then
                         mobjTradeScreenSQL = New LocalDb.ScreenSQL(Global.큕.퀭.gobjSessionLoginDetails.UserId, Constants.ScreenConstants.SCREEN_LIST_TRADES, Global.큕.퀭.gobjScreensSqlConn, Global.큕.퀭.gobjUserSettingsSqlConn)
                         AddHandler mobjTradeScreenSQL.GetDatabaseConnection, AddressOf OpenDefaultSettingsTable
-                        mobjTradeScreenSQL.NameLocationMap = 퀡퀄 'Note: At the time of initializing we need to sent NameLocationMap for both the cases. If Security has same Location , then ImportBook for Security can by pass
+                        mobjTradeScreenSQL.NameLocationMap = mobjTradeLocationHash 'Note: At the time of initializing we need to sent NameLocationMap for both the cases. If Security has same Location , then ImportBook for Security can by pass
                     End If
                 End If
                 If pblnClearOrderList = True Then
@@ -585,9 +585,9 @@ Partial Public Class frmListBankTransactions
                 ' A column name missing from the map gives Nothing, which CType turns into 0, so
                 ' field 0 is read. Only an explicit -1 entry produces an empty field. Names are
                 ' trimmed and upper-cased first, so the map keys must be stored that way.
-                lintLocationInRead = CType(퀡퀱(larrstrColumn(lintIndex).Trim.ToUpper()), Integer)
+                lintLocationInRead = CType(mobjOrderLocationHash(larrstrColumn(lintIndex).Trim.ToUpper()), Integer)
             Else
-                lintLocationInRead = CType(퀡퀄(larrstrColumn(lintIndex).Trim.ToUpper()), Integer)
+                lintLocationInRead = CType(mobjTradeLocationHash(larrstrColumn(lintIndex).Trim.ToUpper()), Integer)
 
             End If
             If lintLocationInRead = -1 Then
@@ -651,7 +651,7 @@ Partial Public Class frmListBankTransactions
                         Dim lobjTotalsRecord As New RecordSplitter.RecordHelper(lstrTotalsRecord)
                         lobjTotalsRecord.records(1) = CompleteRecord.getRecord(1)
                         lobjTotalsRecord.records(5) = lobjTotalsRecord.records(2)
-                        퀡큏 = CDec(lobjTotalsRecord.getFieldByName(5, a.fn.퀐퀶(), 1))
+                        mdecTradesTotalValue = CDec(lobjTotalsRecord.getFieldByName(5, a.fn.퀐퀶(), 1))
                     End If
                     lvTrades.SetMessage(CompleteRecord)
                     showTotalQuantitiesForLocalBook(CType(Nothing, RecordSplitter.RecordHelper))
@@ -684,9 +684,9 @@ Partial Public Class frmListBankTransactions
                             ' status bar unchanged. Example: a total of 1000.50 plus a row value
                             ' of 250.25 shows 1250.75.
                             Dim lintCurrentValue As Double = CType(Me.lvTrades.GetItemAt(llngItemNo, lintLvlColumnIndex), Double)
-                            퀡큏 = CDec(퀡큏 + lintCurrentValue)
+                            mdecTradesTotalValue = CDec(mdecTradesTotalValue + lintCurrentValue)
                             sbarCount.Text = a.fn.퀝큔() & CStr(CType(Me.lvTrades, FasTradeListview.VirtualObjectListView).GetItemCount)
-                            sbarValue.Text = a.fn.퀝퀳() & CStr(퀡큏)
+                            sbarValue.Text = a.fn.퀝퀳() & CStr(mdecTradesTotalValue)
                         Catch ex As Exception
 
                         End Try

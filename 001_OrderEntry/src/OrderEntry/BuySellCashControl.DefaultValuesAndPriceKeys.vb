@@ -6,7 +6,7 @@ Namespace OrderEntry
         Private mobjCashOrderEntry As OrderEntry.CashOrderEntry
 
         ''' <summary>
-        ''' Fills 큲, 퀲 and 큨 for the selected order type. In Mode 1 the price comes from the first
+        ''' Fills PriceTextBox, ProtectionTextBox and TriggerPriceTextBox for the selected order type. In Mode 1 the price comes from the first
         ''' source that applies: the security's defaultPrice (only when IsDefaultOrdSettings is set
         ''' and the value is nonzero), then the live ask for a buy or the bid for a sell, then
         ''' mobjCashOrderEntry.Price, then a.fn.큨(). Protection follows the same pattern: defaultProtPer under the
@@ -38,70 +38,70 @@ Namespace OrderEntry
 
                 ' This branch covers limit, market and block deal. SL-M, OCO, SL and any other
                 ' type go to the Else.
-                If (CType(큣(), System.Windows.Forms.ComboBox).Text.Trim.ToUpper = Constants.General.ORDER_TYPE_LIMIT.ToUpper) OrElse
-                (CType(큣(), System.Windows.Forms.ComboBox).Text.Trim.ToUpper = Constants.General.ORDER_TYPE_MKT.ToUpper) OrElse
-                CType(큣(), System.Windows.Forms.ComboBox).Text.Trim.ToUpper = Constants.General.ORDER_TYPE_BLOCKDEAL.ToUpper Then
+                If (CType(OrderTypeComboBox(), System.Windows.Forms.ComboBox).Text.Trim.ToUpper = Constants.General.ORDER_TYPE_LIMIT.ToUpper) OrElse
+                (CType(OrderTypeComboBox(), System.Windows.Forms.ComboBox).Text.Trim.ToUpper = Constants.General.ORDER_TYPE_MKT.ToUpper) OrElse
+                CType(OrderTypeComboBox(), System.Windows.Forms.ComboBox).Text.Trim.ToUpper = Constants.General.ORDER_TYPE_BLOCKDEAL.ToUpper Then
 
-                    ' Market orders take a.fn.큨() in 큲 and lock the field; limit and block deal
+                    ' Market orders take a.fn.큨() in PriceTextBox and lock the field; limit and block deal
                     ' leave it editable.
-                    If CType(큣(), System.Windows.Forms.ComboBox).Text.Trim.ToUpper = Constants.General.ORDER_TYPE_MKT.ToUpper Then
-                        CType(큲(), System.Windows.Forms.TextBox).Text = a.fn.큨()
-                        큲().Enabled = False
+                    If CType(OrderTypeComboBox(), System.Windows.Forms.ComboBox).Text.Trim.ToUpper = Constants.General.ORDER_TYPE_MKT.ToUpper Then
+                        CType(PriceTextBox(), System.Windows.Forms.TextBox).Text = a.fn.큨()
+                        PriceTextBox().Enabled = False
                     Else
-                        큲().Enabled = True
+                        PriceTextBox().Enabled = True
                     End If
 
                     ' Text <> 0 converts the text to a number at run time. Checking IsNumeric
-                    ' first with AndAlso keeps non-numeric text from throwing. This test reads 큲
+                    ' first with AndAlso keeps non-numeric text from throwing. This test reads PriceTextBox
                     ' before the Mode 1 default price below is written, so the enable state
                     ' follows the earlier text.
-                    If IsNumeric(CType(큲(), System.Windows.Forms.TextBox).Text) AndAlso CType(큲(), System.Windows.Forms.TextBox).Text <> 0 Then
-                        CType(퀲(), System.Windows.Forms.TextBox).Text = a.fn.퀈()
-                        퀲().Enabled = False
+                    If IsNumeric(CType(PriceTextBox(), System.Windows.Forms.TextBox).Text) AndAlso CType(PriceTextBox(), System.Windows.Forms.TextBox).Text <> 0 Then
+                        CType(ProtectionTextBox(), System.Windows.Forms.TextBox).Text = a.fn.퀈()
+                        ProtectionTextBox().Enabled = False
                     Else
-                        퀲().Enabled = True
+                        ProtectionTextBox().Enabled = True
                     End If
 
                     If mobjCashOrderEntry.Mode = 1 Then
-                        ' If 큲 is zero and SecurityInfo exists but neither the security default
-                        ' nor preference 21 applies, 퀲 keeps its existing text. The a.fn.퀈() reset
-                        ' below runs only when SecurityInfo is Nothing or 큲 is non-numeric or
+                        ' If PriceTextBox is zero and SecurityInfo exists but neither the security default
+                        ' nor preference 21 applies, ProtectionTextBox keeps its existing text. The a.fn.퀈() reset
+                        ' below runs only when SecurityInfo is Nothing or PriceTextBox is non-numeric or
                         ' nonzero, and the preference did not apply.
-                        If IsNumeric(CType(큲(), System.Windows.Forms.TextBox).Text) AndAlso CType(큲(), System.Windows.Forms.TextBox).Text = 0 AndAlso Not mobjCashOrderEntry.SecurityInfo Is Nothing Then
+                        If IsNumeric(CType(PriceTextBox(), System.Windows.Forms.TextBox).Text) AndAlso CType(PriceTextBox(), System.Windows.Forms.TextBox).Text = 0 AndAlso Not mobjCashOrderEntry.SecurityInfo Is Nothing Then
 
                             ' IsNumeric is checked before CDec, so a non-numeric default is
                             ' skipped instead of throwing. A zero default also falls through to
                             ' the preference.
                             If Not mobjCashOrderEntry.SecurityInfo Is Nothing AndAlso Not (String.IsNullOrWhiteSpace(mobjCashOrderEntry.SecurityInfo.defaultProtPer)) AndAlso IsNumeric(mobjCashOrderEntry.SecurityInfo.defaultProtPer) AndAlso CDec(mobjCashOrderEntry.SecurityInfo.defaultProtPer) <> 0 AndAlso mobjCashOrderEntry.SecurityInfo.IsDefaultOrdSettings Then
                                 'Protection % should be taken always
-                                CType(퀲(), System.Windows.Forms.TextBox).Text = mobjCashOrderEntry.SecurityInfo.defaultProtPer
+                                CType(ProtectionTextBox(), System.Windows.Forms.TextBox).Text = mobjCashOrderEntry.SecurityInfo.defaultProtPer
 
                             Else
-                                If Not dblDefaultProtection = 0.0 AndAlso IsNumeric(CType(큲(), System.Windows.Forms.TextBox).Text) AndAlso CType(큲(), System.Windows.Forms.TextBox).Text = 0 Then
-                                    CType(퀲(), System.Windows.Forms.TextBox).Text = dblDefaultProtection
+                                If Not dblDefaultProtection = 0.0 AndAlso IsNumeric(CType(PriceTextBox(), System.Windows.Forms.TextBox).Text) AndAlso CType(PriceTextBox(), System.Windows.Forms.TextBox).Text = 0 Then
+                                    CType(ProtectionTextBox(), System.Windows.Forms.TextBox).Text = dblDefaultProtection
                                 End If
 
                             End If
 
-                        ElseIf Not dblDefaultProtection = 0.0 AndAlso IsNumeric(CType(큲(), System.Windows.Forms.TextBox).Text) AndAlso CType(큲(), System.Windows.Forms.TextBox).Text = 0 Then
-                            CType(퀲(), System.Windows.Forms.TextBox).Text = dblDefaultProtection
+                        ElseIf Not dblDefaultProtection = 0.0 AndAlso IsNumeric(CType(PriceTextBox(), System.Windows.Forms.TextBox).Text) AndAlso CType(PriceTextBox(), System.Windows.Forms.TextBox).Text = 0 Then
+                            CType(ProtectionTextBox(), System.Windows.Forms.TextBox).Text = dblDefaultProtection
                         Else
-                            CType(퀲(), System.Windows.Forms.TextBox).Text = a.fn.퀈()
+                            CType(ProtectionTextBox(), System.Windows.Forms.TextBox).Text = a.fn.퀈()
                         End If
-                        ' Mode 1 resets 큨 here and Mode 2 does the same below. Other modes leave
+                        ' Mode 1 resets TriggerPriceTextBox here and Mode 2 does the same below. Other modes leave
                         ' its text as it is, but the field is disabled in every case.
-                        CType(큨(), System.Windows.Forms.TextBox).Text = a.fn.퀈()
+                        CType(TriggerPriceTextBox(), System.Windows.Forms.TextBox).Text = a.fn.퀈()
 
                     ElseIf mobjCashOrderEntry.Mode = 2 Then
-                        CType(큨(), System.Windows.Forms.TextBox).Text = a.fn.퀈()
+                        CType(TriggerPriceTextBox(), System.Windows.Forms.TextBox).Text = a.fn.퀈()
                     End If
-                    큨().Enabled = False
+                    TriggerPriceTextBox().Enabled = False
 
                     If mobjCashOrderEntry.Mode = 1 Then
 
                         ' Only limit gets a default price. Market was fixed above, and block deal
-                        ' keeps what 큲 already holds.
-                        If CType(큣(), System.Windows.Forms.ComboBox).Text.Trim.ToUpper = Constants.General.ORDER_TYPE_LIMIT.ToUpper Then
+                        ' keeps what PriceTextBox already holds.
+                        If CType(OrderTypeComboBox(), System.Windows.Forms.ComboBox).Text.Trim.ToUpper = Constants.General.ORDER_TYPE_LIMIT.ToUpper Then
                             Dim dblMarketPrice As Double = 0.0
                             ' BuySellIndicator must be upper case to match. Any other value,
                             ' including lower-case text, takes the bid path.
@@ -118,58 +118,58 @@ Namespace OrderEntry
                             End If
 
                             If Not mobjCashOrderEntry.SecurityInfo Is Nothing AndAlso Not (String.IsNullOrWhiteSpace(mobjCashOrderEntry.SecurityInfo.defaultPrice)) AndAlso IsNumeric(mobjCashOrderEntry.SecurityInfo.defaultPrice) AndAlso CDec(mobjCashOrderEntry.SecurityInfo.defaultPrice) <> 0 AndAlso mobjCashOrderEntry.SecurityInfo.IsDefaultOrdSettings Then
-                                CType(큲(), System.Windows.Forms.TextBox).Text = mobjCashOrderEntry.SecurityInfo.defaultPrice
+                                CType(PriceTextBox(), System.Windows.Forms.TextBox).Text = mobjCashOrderEntry.SecurityInfo.defaultPrice
                             ElseIf dblMarketPrice > 0 Then
-                                CType(큲(), System.Windows.Forms.TextBox).Text = dblMarketPrice
+                                CType(PriceTextBox(), System.Windows.Forms.TextBox).Text = dblMarketPrice
                             ElseIf IsNumeric(mobjCashOrderEntry.Price) AndAlso CDbl(mobjCashOrderEntry.Price) > 0.0 Then
-                                CType(큲(), System.Windows.Forms.TextBox).Text = mobjCashOrderEntry.Price
+                                CType(PriceTextBox(), System.Windows.Forms.TextBox).Text = mobjCashOrderEntry.Price
                             Else
                                 'If Moficiation Mkt Type Allow
                                 'Marketprice should be set
-                                CType(큲(), System.Windows.Forms.TextBox).Text = a.fn.큨()
+                                CType(PriceTextBox(), System.Windows.Forms.TextBox).Text = a.fn.큨()
                             End If
                         End If
                     End If
                 Else
-                    ' SL-M locks 큲 to a.fn.큨() and resets 퀲 first. Protection is then enabled only
-                    ' when 큲 ends up zero or non-numeric.
-                    If (CType(큣(), System.Windows.Forms.ComboBox).Text.Trim.ToUpper) = Constants.General.ORDER_TYPE_SLM.ToUpper Then
-                        CType(큲(), System.Windows.Forms.TextBox).Text = a.fn.큨()
-                        큲().Enabled = False
-                        CType(퀲(), System.Windows.Forms.TextBox).Text = a.fn.퀈()
-                        퀲().Enabled = True
+                    ' SL-M locks PriceTextBox to a.fn.큨() and resets ProtectionTextBox first. Protection is then enabled only
+                    ' when PriceTextBox ends up zero or non-numeric.
+                    If (CType(OrderTypeComboBox(), System.Windows.Forms.ComboBox).Text.Trim.ToUpper) = Constants.General.ORDER_TYPE_SLM.ToUpper Then
+                        CType(PriceTextBox(), System.Windows.Forms.TextBox).Text = a.fn.큨()
+                        PriceTextBox().Enabled = False
+                        CType(ProtectionTextBox(), System.Windows.Forms.TextBox).Text = a.fn.퀈()
+                        ProtectionTextBox().Enabled = True
 
-                        If IsNumeric(CType(큲(), System.Windows.Forms.TextBox).Text) AndAlso CType(큲(), System.Windows.Forms.TextBox).Text <> 0 Then
-                            퀲().Enabled = False
+                        If IsNumeric(CType(PriceTextBox(), System.Windows.Forms.TextBox).Text) AndAlso CType(PriceTextBox(), System.Windows.Forms.TextBox).Text <> 0 Then
+                            ProtectionTextBox().Enabled = False
                         Else
-                            퀲().Enabled = True
+                            ProtectionTextBox().Enabled = True
 
-                            If IsNumeric(CType(큲(), System.Windows.Forms.TextBox).Text) AndAlso CType(큲(), System.Windows.Forms.TextBox).Text = 0 AndAlso Not mobjCashOrderEntry.SecurityInfo Is Nothing Then
+                            If IsNumeric(CType(PriceTextBox(), System.Windows.Forms.TextBox).Text) AndAlso CType(PriceTextBox(), System.Windows.Forms.TextBox).Text = 0 AndAlso Not mobjCashOrderEntry.SecurityInfo Is Nothing Then
 
                                 If Not mobjCashOrderEntry.SecurityInfo Is Nothing AndAlso Not (String.IsNullOrWhiteSpace(mobjCashOrderEntry.SecurityInfo.defaultProtPer)) AndAlso IsNumeric(mobjCashOrderEntry.SecurityInfo.defaultProtPer) AndAlso CDec(mobjCashOrderEntry.SecurityInfo.defaultProtPer) <> 0 AndAlso mobjCashOrderEntry.SecurityInfo.IsDefaultOrdSettings Then
                                     'Protection % should be taken always
-                                    CType(퀲(), System.Windows.Forms.TextBox).Text = mobjCashOrderEntry.SecurityInfo.defaultProtPer
+                                    CType(ProtectionTextBox(), System.Windows.Forms.TextBox).Text = mobjCashOrderEntry.SecurityInfo.defaultProtPer
 
                                 Else
-                                    If Not dblDefaultProtection = 0.0 AndAlso IsNumeric(CType(큲(), System.Windows.Forms.TextBox).Text) AndAlso CType(큲(), System.Windows.Forms.TextBox).Text = 0 Then
-                                        CType(퀲(), System.Windows.Forms.TextBox).Text = dblDefaultProtection
+                                    If Not dblDefaultProtection = 0.0 AndAlso IsNumeric(CType(PriceTextBox(), System.Windows.Forms.TextBox).Text) AndAlso CType(PriceTextBox(), System.Windows.Forms.TextBox).Text = 0 Then
+                                        CType(ProtectionTextBox(), System.Windows.Forms.TextBox).Text = dblDefaultProtection
                                     End If
 
                                 End If
 
-                            ElseIf Not dblDefaultProtection = 0.0 AndAlso IsNumeric(CType(큲(), System.Windows.Forms.TextBox).Text) AndAlso CType(큲(), System.Windows.Forms.TextBox).Text = 0 Then
-                                CType(퀲(), System.Windows.Forms.TextBox).Text = dblDefaultProtection
+                            ElseIf Not dblDefaultProtection = 0.0 AndAlso IsNumeric(CType(PriceTextBox(), System.Windows.Forms.TextBox).Text) AndAlso CType(PriceTextBox(), System.Windows.Forms.TextBox).Text = 0 Then
+                                CType(ProtectionTextBox(), System.Windows.Forms.TextBox).Text = dblDefaultProtection
                             Else
-                                CType(퀲(), System.Windows.Forms.TextBox).Text = a.fn.퀈()
+                                CType(ProtectionTextBox(), System.Windows.Forms.TextBox).Text = a.fn.퀈()
                             End If
                         End If
 
-                    ElseIf (CType(큣(), System.Windows.Forms.ComboBox).Text.Trim.ToUpper) = Constants.General.ORDER_TYPE_OCO.ToUpper Then
+                    ElseIf (CType(OrderTypeComboBox(), System.Windows.Forms.ComboBox).Text.Trim.ToUpper) = Constants.General.ORDER_TYPE_OCO.ToUpper Then
                         ' Unlike limit, OCO fills its default price before the protection check
                         ' further down, so that check sees the new price.
                         CType(퀘(), System.Windows.Forms.Label).Text = a.fn.퀮퀄()
-                        큲().Enabled = True
-                        CType(퀲(), System.Windows.Forms.TextBox).Text = a.fn.퀈()
+                        PriceTextBox().Enabled = True
+                        CType(ProtectionTextBox(), System.Windows.Forms.TextBox).Text = a.fn.퀈()
                         Dim dblMarketPrice As Double = 0.0
                         If mobjCashOrderEntry.Mode = 1 Then
 
@@ -184,56 +184,56 @@ Namespace OrderEntry
                             End If
 
                             If Not mobjCashOrderEntry.SecurityInfo Is Nothing AndAlso Not (String.IsNullOrWhiteSpace(mobjCashOrderEntry.SecurityInfo.defaultPrice)) AndAlso IsNumeric(mobjCashOrderEntry.SecurityInfo.defaultPrice) AndAlso CDec(mobjCashOrderEntry.SecurityInfo.defaultPrice) <> 0 AndAlso mobjCashOrderEntry.SecurityInfo.IsDefaultOrdSettings Then
-                                CType(큲(), System.Windows.Forms.TextBox).Text = mobjCashOrderEntry.SecurityInfo.defaultPrice
+                                CType(PriceTextBox(), System.Windows.Forms.TextBox).Text = mobjCashOrderEntry.SecurityInfo.defaultPrice
                             ElseIf dblMarketPrice > 0 Then
-                                CType(큲(), System.Windows.Forms.TextBox).Text = dblMarketPrice
+                                CType(PriceTextBox(), System.Windows.Forms.TextBox).Text = dblMarketPrice
                             ElseIf IsNumeric(mobjCashOrderEntry.Price) AndAlso CDbl(mobjCashOrderEntry.Price) > 0.0 Then
-                                CType(큲(), System.Windows.Forms.TextBox).Text = mobjCashOrderEntry.Price
+                                CType(PriceTextBox(), System.Windows.Forms.TextBox).Text = mobjCashOrderEntry.Price
                             Else
-                                CType(큲(), System.Windows.Forms.TextBox).Text = a.fn.큨()
+                                CType(PriceTextBox(), System.Windows.Forms.TextBox).Text = a.fn.큨()
                             End If
 
                         End If
-                        If IsNumeric(CType(큲(), System.Windows.Forms.TextBox).Text) AndAlso CType(큲(), System.Windows.Forms.TextBox).Text <> 0 Then
-                            퀲().Enabled = False
+                        If IsNumeric(CType(PriceTextBox(), System.Windows.Forms.TextBox).Text) AndAlso CType(PriceTextBox(), System.Windows.Forms.TextBox).Text <> 0 Then
+                            ProtectionTextBox().Enabled = False
                         Else
-                            퀲().Enabled = True
+                            ProtectionTextBox().Enabled = True
 
-                            If IsNumeric(CType(큲(), System.Windows.Forms.TextBox).Text) AndAlso CType(큲(), System.Windows.Forms.TextBox).Text = 0 AndAlso Not mobjCashOrderEntry.SecurityInfo Is Nothing Then
+                            If IsNumeric(CType(PriceTextBox(), System.Windows.Forms.TextBox).Text) AndAlso CType(PriceTextBox(), System.Windows.Forms.TextBox).Text = 0 AndAlso Not mobjCashOrderEntry.SecurityInfo Is Nothing Then
 
                                 If Not mobjCashOrderEntry.SecurityInfo Is Nothing AndAlso Not (String.IsNullOrWhiteSpace(mobjCashOrderEntry.SecurityInfo.defaultProtPer)) AndAlso IsNumeric(mobjCashOrderEntry.SecurityInfo.defaultProtPer) AndAlso CDec(mobjCashOrderEntry.SecurityInfo.defaultProtPer) <> 0 AndAlso mobjCashOrderEntry.SecurityInfo.IsDefaultOrdSettings Then
                                     'Protection % should be taken always
-                                    CType(퀲(), System.Windows.Forms.TextBox).Text = mobjCashOrderEntry.SecurityInfo.defaultProtPer
+                                    CType(ProtectionTextBox(), System.Windows.Forms.TextBox).Text = mobjCashOrderEntry.SecurityInfo.defaultProtPer
 
                                 Else
-                                    If Not dblDefaultProtection = 0.0 AndAlso IsNumeric(CType(큲(), System.Windows.Forms.TextBox).Text) AndAlso CType(큲(), System.Windows.Forms.TextBox).Text = 0 Then
-                                        CType(퀲(), System.Windows.Forms.TextBox).Text = dblDefaultProtection
+                                    If Not dblDefaultProtection = 0.0 AndAlso IsNumeric(CType(PriceTextBox(), System.Windows.Forms.TextBox).Text) AndAlso CType(PriceTextBox(), System.Windows.Forms.TextBox).Text = 0 Then
+                                        CType(ProtectionTextBox(), System.Windows.Forms.TextBox).Text = dblDefaultProtection
                                     End If
 
                                 End If
 
-                            ElseIf Not dblDefaultProtection = 0.0 AndAlso IsNumeric(CType(큲(), System.Windows.Forms.TextBox).Text) AndAlso CType(큲(), System.Windows.Forms.TextBox).Text = 0 Then
-                                CType(퀲(), System.Windows.Forms.TextBox).Text = dblDefaultProtection
+                            ElseIf Not dblDefaultProtection = 0.0 AndAlso IsNumeric(CType(PriceTextBox(), System.Windows.Forms.TextBox).Text) AndAlso CType(PriceTextBox(), System.Windows.Forms.TextBox).Text = 0 Then
+                                CType(ProtectionTextBox(), System.Windows.Forms.TextBox).Text = dblDefaultProtection
                             Else
-                                CType(퀲(), System.Windows.Forms.TextBox).Text = a.fn.퀈()
+                                CType(ProtectionTextBox(), System.Windows.Forms.TextBox).Text = a.fn.퀈()
                             End If
 
                         End If
 
                     Else
 
-                        큲().Enabled = True
-                        ' For SL and the remaining types, 퀲 is reset without condition. It is then
-                        ' enabled only when 큲 is zero or non-numeric.
-                        CType(퀲(), System.Windows.Forms.TextBox).Text = a.fn.퀈()
-                        If IsNumeric(CType(큲(), System.Windows.Forms.TextBox).Text) AndAlso CType(큲(), System.Windows.Forms.TextBox).Text <> 0 Then
-                            퀲().Enabled = False
+                        PriceTextBox().Enabled = True
+                        ' For SL and the remaining types, ProtectionTextBox is reset without condition. It is then
+                        ' enabled only when PriceTextBox is zero or non-numeric.
+                        CType(ProtectionTextBox(), System.Windows.Forms.TextBox).Text = a.fn.퀈()
+                        If IsNumeric(CType(PriceTextBox(), System.Windows.Forms.TextBox).Text) AndAlso CType(PriceTextBox(), System.Windows.Forms.TextBox).Text <> 0 Then
+                            ProtectionTextBox().Enabled = False
                         Else
-                            퀲().Enabled = True
+                            ProtectionTextBox().Enabled = True
                         End If
                         ' Only SL gets a default price here; any other type in this branch keeps
-                        ' the current 큲 text.
-                        If CType(큣(), System.Windows.Forms.ComboBox).Text.Trim.ToUpper = Constants.General.ORDER_TYPE_SL.ToUpper Then
+                        ' the current PriceTextBox text.
+                        If CType(OrderTypeComboBox(), System.Windows.Forms.ComboBox).Text.Trim.ToUpper = Constants.General.ORDER_TYPE_SL.ToUpper Then
                             Dim dblMarketPrice As Double = 0.0
                             If mobjCashOrderEntry.Mode = 1 Then
 
@@ -248,41 +248,41 @@ Namespace OrderEntry
                                 End If
 
                                 If Not mobjCashOrderEntry.SecurityInfo Is Nothing AndAlso Not (String.IsNullOrWhiteSpace(mobjCashOrderEntry.SecurityInfo.defaultPrice)) AndAlso IsNumeric(mobjCashOrderEntry.SecurityInfo.defaultPrice) AndAlso CDec(mobjCashOrderEntry.SecurityInfo.defaultPrice) <> 0 AndAlso mobjCashOrderEntry.SecurityInfo.IsDefaultOrdSettings Then
-                                    CType(큲(), System.Windows.Forms.TextBox).Text = mobjCashOrderEntry.SecurityInfo.defaultPrice
+                                    CType(PriceTextBox(), System.Windows.Forms.TextBox).Text = mobjCashOrderEntry.SecurityInfo.defaultPrice
                                 ElseIf dblMarketPrice > 0 Then
-                                    CType(큲(), System.Windows.Forms.TextBox).Text = dblMarketPrice
+                                    CType(PriceTextBox(), System.Windows.Forms.TextBox).Text = dblMarketPrice
                                 ElseIf IsNumeric(mobjCashOrderEntry.Price) AndAlso CDbl(mobjCashOrderEntry.Price) > 0.0 Then
-                                    CType(큲(), System.Windows.Forms.TextBox).Text = mobjCashOrderEntry.Price
+                                    CType(PriceTextBox(), System.Windows.Forms.TextBox).Text = mobjCashOrderEntry.Price
                                 Else
-                                    CType(큲(), System.Windows.Forms.TextBox).Text = a.fn.큨()
+                                    CType(PriceTextBox(), System.Windows.Forms.TextBox).Text = a.fn.큨()
                                 End If
 
 
                             End If
-                            If IsNumeric(CType(큲(), System.Windows.Forms.TextBox).Text) AndAlso CType(큲(), System.Windows.Forms.TextBox).Text = 0 AndAlso Not mobjCashOrderEntry.SecurityInfo Is Nothing Then
+                            If IsNumeric(CType(PriceTextBox(), System.Windows.Forms.TextBox).Text) AndAlso CType(PriceTextBox(), System.Windows.Forms.TextBox).Text = 0 AndAlso Not mobjCashOrderEntry.SecurityInfo Is Nothing Then
                                 If Not String.IsNullOrWhiteSpace(mobjCashOrderEntry.SecurityInfo.defaultProtPer) AndAlso IsNumeric(mobjCashOrderEntry.SecurityInfo.defaultProtPer) AndAlso CDec(mobjCashOrderEntry.SecurityInfo.defaultProtPer) <> 0 AndAlso mobjCashOrderEntry.SecurityInfo.IsDefaultOrdSettings Then
                                     'Protection % should be taken always
-                                    CType(퀲(), System.Windows.Forms.TextBox).Text = mobjCashOrderEntry.SecurityInfo.defaultProtPer
+                                    CType(ProtectionTextBox(), System.Windows.Forms.TextBox).Text = mobjCashOrderEntry.SecurityInfo.defaultProtPer
                                 Else
-                                    If Not dblDefaultProtection = 0.0 AndAlso IsNumeric(CType(큲(), System.Windows.Forms.TextBox).Text) AndAlso CType(큲(), System.Windows.Forms.TextBox).Text = 0 Then
-                                        CType(퀲(), System.Windows.Forms.TextBox).Text = dblDefaultProtection
+                                    If Not dblDefaultProtection = 0.0 AndAlso IsNumeric(CType(PriceTextBox(), System.Windows.Forms.TextBox).Text) AndAlso CType(PriceTextBox(), System.Windows.Forms.TextBox).Text = 0 Then
+                                        CType(ProtectionTextBox(), System.Windows.Forms.TextBox).Text = dblDefaultProtection
                                     End If
                                 End If
 
-                            ElseIf Not dblDefaultProtection = 0.0 AndAlso IsNumeric(CType(큲(), System.Windows.Forms.TextBox).Text) AndAlso CType(큲(), System.Windows.Forms.TextBox).Text = 0 Then
-                                CType(퀲(), System.Windows.Forms.TextBox).Text = dblDefaultProtection
+                            ElseIf Not dblDefaultProtection = 0.0 AndAlso IsNumeric(CType(PriceTextBox(), System.Windows.Forms.TextBox).Text) AndAlso CType(PriceTextBox(), System.Windows.Forms.TextBox).Text = 0 Then
+                                CType(ProtectionTextBox(), System.Windows.Forms.TextBox).Text = dblDefaultProtection
                             Else
-                                CType(퀲(), System.Windows.Forms.TextBox).Text = a.fn.퀈()
+                                CType(ProtectionTextBox(), System.Windows.Forms.TextBox).Text = a.fn.퀈()
                             End If
 
                         End If
                     End If
 
-                    큨().Enabled = True
+                    TriggerPriceTextBox().Enabled = True
                     ' The trigger field is editable for every type outside the limit, market and
                     ' block deal branch. In every mode except 2, its text is reset to a.fn.큨().
                     If Not mobjCashOrderEntry.Mode = 2 Then
-                        CType(큨(), System.Windows.Forms.TextBox).Text = a.fn.큨()
+                        CType(TriggerPriceTextBox(), System.Windows.Forms.TextBox).Text = a.fn.큨()
                     End If
                 End If
             Catch ex As Exception
@@ -294,7 +294,7 @@ Namespace OrderEntry
         End Sub
 
         ''' <summary>
-        ''' Steps 큲 by one tick on Up or Down, then snaps it to the tick grid. TickSize is divided
+        ''' Steps PriceTextBox by one tick on Up or Down, then snaps it to the tick grid. TickSize is divided
         ''' by 100: a TickSize of 5 gives a step of 0.05.
         ''' </summary>
         Private Sub PriceTextBox_KeyDown(
@@ -316,51 +316,51 @@ Namespace OrderEntry
 
                 ' Empty text and a.fn.큓쿼() both count as zero. Any other non-numeric text makes
                 ' CDbl throw into the Catch.
-                If CType(큲(), System.Windows.Forms.TextBox).Text.Trim.Length = 0 OrElse CType(큲(), System.Windows.Forms.TextBox).Text.Trim = a.fn.큓쿼() Then
+                If CType(PriceTextBox(), System.Windows.Forms.TextBox).Text.Trim.Length = 0 OrElse CType(PriceTextBox(), System.Windows.Forms.TextBox).Text.Trim = a.fn.큓쿼() Then
                     dblPrice = 0
                 Else
-                    dblPrice = CDbl(CType(큲(), System.Windows.Forms.TextBox).Text)
+                    dblPrice = CDbl(CType(PriceTextBox(), System.Windows.Forms.TextBox).Text)
                 End If
 
 
                 If dblTickSize > 0 AndAlso (e.KeyCode = Keys.Down) Then
                     If (dblPrice <> dblTickSize OrElse (dblPrice = dblTickSize)) Then   'condition added 
-                        CType(큲(), System.Windows.Forms.TextBox).Text = CDbl(dblPrice - dblTickSize)
+                        CType(PriceTextBox(), System.Windows.Forms.TextBox).Text = CDbl(dblPrice - dblTickSize)
                     End If
                     ' If the price before the step was zero or below, the field is reset to
                     ' a.fn.큨() instead of keeping a negative result. The same reset happens when
                     ' the result text equals a.fn.퀒().
-                    If ((dblPrice <= 0) OrElse (CType(큲(), System.Windows.Forms.TextBox).Text = a.fn.퀒())) Then
-                        CType(큲(), System.Windows.Forms.TextBox).Text = a.fn.큨()
+                    If ((dblPrice <= 0) OrElse (CType(PriceTextBox(), System.Windows.Forms.TextBox).Text = a.fn.퀒())) Then
+                        CType(PriceTextBox(), System.Windows.Forms.TextBox).Text = a.fn.큨()
                     End If
                 ElseIf dblTickSize > 0 AndAlso (e.KeyCode = Keys.Up) Then
-                    CType(큲(), System.Windows.Forms.TextBox).Text = CDbl(dblPrice + dblTickSize)
+                    CType(PriceTextBox(), System.Windows.Forms.TextBox).Text = CDbl(dblPrice + dblTickSize)
                 ElseIf (e.KeyCode = Keys.Delete) Then
                     e.Handled = True
                 End If
 
 
                 ' A blank or zero result is left as it is; non-numeric text throws here.
-                If Not String.IsNullOrWhiteSpace(CType(큲(), System.Windows.Forms.TextBox).Text) Then
-                    If CDbl(CType(큲(), System.Windows.Forms.TextBox).Text.Trim) <> 0 Then
+                If Not String.IsNullOrWhiteSpace(CType(PriceTextBox(), System.Windows.Forms.TextBox).Text) Then
+                    If CDbl(CType(PriceTextBox(), System.Windows.Forms.TextBox).Text.Trim) <> 0 Then
                         If e.KeyCode = Keys.Up OrElse e.KeyCode = Keys.Down Then
                             ' Snapping divides by the tick, rounds half away from zero, multiplies
                             ' back, then rounds to 2 places to drop binary residue. With a tick of
                             ' 0.05, 100.07 gives 2001.4, then 2001, then 100.05. Text that has no
                             ' a.fn.퀈퀞() after its first character gets a.fn.퀕퀥() appended instead.
-                            If CType(큲(), System.Windows.Forms.TextBox).Text.IndexOf(a.fn.퀈퀞()) > 0 Then
+                            If CType(PriceTextBox(), System.Windows.Forms.TextBox).Text.IndexOf(a.fn.퀈퀞()) > 0 Then
                                 'round the value sent by exchange to valid
-                                CType(큲(), System.Windows.Forms.TextBox).Text = Math.Round(CDbl(Math.Round(CDbl(CType(큲(), System.Windows.Forms.TextBox).Text) / dblTickSize, MidpointRounding.AwayFromZero) * dblTickSize), 2)
+                                CType(PriceTextBox(), System.Windows.Forms.TextBox).Text = Math.Round(CDbl(Math.Round(CDbl(CType(PriceTextBox(), System.Windows.Forms.TextBox).Text) / dblTickSize, MidpointRounding.AwayFromZero) * dblTickSize), 2)
                                 ' Pads the fraction: one digit after the "." gets a.fn.퀒()
                                 ' appended, and no digits gets a.fn.큃퀒().
-                                If CType(큲(), System.Windows.Forms.TextBox).Text.Trim.Split("."c)(1).Length = 1 Then
-                                    CType(큲(), System.Windows.Forms.TextBox).Text = CType(큲(), System.Windows.Forms.TextBox).Text & a.fn.퀒()
+                                If CType(PriceTextBox(), System.Windows.Forms.TextBox).Text.Trim.Split("."c)(1).Length = 1 Then
+                                    CType(PriceTextBox(), System.Windows.Forms.TextBox).Text = CType(PriceTextBox(), System.Windows.Forms.TextBox).Text & a.fn.퀒()
                                 End If
-                                If CType(큲(), System.Windows.Forms.TextBox).Text.Trim.Split("."c)(1).Length = 0 Then
-                                    CType(큲(), System.Windows.Forms.TextBox).Text = CType(큲(), System.Windows.Forms.TextBox).Text & a.fn.큃퀒()
+                                If CType(PriceTextBox(), System.Windows.Forms.TextBox).Text.Trim.Split("."c)(1).Length = 0 Then
+                                    CType(PriceTextBox(), System.Windows.Forms.TextBox).Text = CType(PriceTextBox(), System.Windows.Forms.TextBox).Text & a.fn.큃퀒()
                                 End If
                             Else
-                                CType(큲(), System.Windows.Forms.TextBox).Text = CType(큲(), System.Windows.Forms.TextBox).Text + a.fn.퀕퀥()
+                                CType(PriceTextBox(), System.Windows.Forms.TextBox).Text = CType(PriceTextBox(), System.Windows.Forms.TextBox).Text + a.fn.퀕퀥()
                             End If
                         End If
                     End If
@@ -378,7 +378,7 @@ Namespace OrderEntry
         End Sub
 
         ''' <summary>
-        ''' Same stepping and snapping as the price handler, applied to 큨. Empty text is not mapped
+        ''' Same stepping and snapping as the price handler, applied to TriggerPriceTextBox. Empty text is not mapped
         ''' to zero here, so CDbl throws on it and the key press only logs.
         ''' </summary>
         Private Sub TriggerPriceTextBox_KeyDown(
@@ -397,40 +397,40 @@ Namespace OrderEntry
                 End If
 
                 Dim dblTriggerPrice As Double
-                If CType(큨(), System.Windows.Forms.TextBox).Text.Trim = a.fn.큓쿼() Then
+                If CType(TriggerPriceTextBox(), System.Windows.Forms.TextBox).Text.Trim = a.fn.큓쿼() Then
                     dblTriggerPrice = 0
                 Else
-                    dblTriggerPrice = CDbl(CType(큨(), System.Windows.Forms.TextBox).Text)
+                    dblTriggerPrice = CDbl(CType(TriggerPriceTextBox(), System.Windows.Forms.TextBox).Text)
                 End If
 
                 If dblTickSize > 0 AndAlso (e.KeyCode = Keys.Down) Then
                     If (dblTriggerPrice <> dblTickSize OrElse (dblTriggerPrice = dblTickSize)) Then   'condition added 
-                        CType(큨(), System.Windows.Forms.TextBox).Text = CDbl(dblTriggerPrice - dblTickSize)
+                        CType(TriggerPriceTextBox(), System.Windows.Forms.TextBox).Text = CDbl(dblTriggerPrice - dblTickSize)
                     End If
-                    If dblTriggerPrice <= 0 OrElse (CType(큨(), System.Windows.Forms.TextBox).Text = a.fn.퀒()) Then
-                        CType(큨(), System.Windows.Forms.TextBox).Text = a.fn.큨()
+                    If dblTriggerPrice <= 0 OrElse (CType(TriggerPriceTextBox(), System.Windows.Forms.TextBox).Text = a.fn.퀒()) Then
+                        CType(TriggerPriceTextBox(), System.Windows.Forms.TextBox).Text = a.fn.큨()
                     End If
                 ElseIf dblTickSize > 0 AndAlso (e.KeyCode = Keys.Up) Then
-                    CType(큨(), System.Windows.Forms.TextBox).Text = CDbl(dblTriggerPrice + dblTickSize)
+                    CType(TriggerPriceTextBox(), System.Windows.Forms.TextBox).Text = CDbl(dblTriggerPrice + dblTickSize)
                 ElseIf (e.KeyCode = Keys.Delete) Then
                     e.Handled = True
                 End If
 
 
-                If Not String.IsNullOrWhiteSpace(CType(큨(), System.Windows.Forms.TextBox).Text) Then
-                    If CDbl(CType(큨(), System.Windows.Forms.TextBox).Text.Trim) <> 0 Then
+                If Not String.IsNullOrWhiteSpace(CType(TriggerPriceTextBox(), System.Windows.Forms.TextBox).Text) Then
+                    If CDbl(CType(TriggerPriceTextBox(), System.Windows.Forms.TextBox).Text.Trim) <> 0 Then
                         If e.KeyCode = Keys.Up OrElse e.KeyCode = Keys.Down Then
-                            If CType(큨(), System.Windows.Forms.TextBox).Text.IndexOf(a.fn.퀈퀞()) > 0 Then
+                            If CType(TriggerPriceTextBox(), System.Windows.Forms.TextBox).Text.IndexOf(a.fn.퀈퀞()) > 0 Then
                                 'round the value sent by exchange to valid
-                                CType(큨(), System.Windows.Forms.TextBox).Text = Math.Round(CDbl(Math.Round(CDbl(CType(큨(), System.Windows.Forms.TextBox).Text) / dblTickSize, MidpointRounding.AwayFromZero) * dblTickSize), 2)
-                                If CType(큨(), System.Windows.Forms.TextBox).Text.Trim.Split("."c)(1).Length = 1 Then
-                                    CType(큨(), System.Windows.Forms.TextBox).Text = CType(큨(), System.Windows.Forms.TextBox).Text & a.fn.퀒()
+                                CType(TriggerPriceTextBox(), System.Windows.Forms.TextBox).Text = Math.Round(CDbl(Math.Round(CDbl(CType(TriggerPriceTextBox(), System.Windows.Forms.TextBox).Text) / dblTickSize, MidpointRounding.AwayFromZero) * dblTickSize), 2)
+                                If CType(TriggerPriceTextBox(), System.Windows.Forms.TextBox).Text.Trim.Split("."c)(1).Length = 1 Then
+                                    CType(TriggerPriceTextBox(), System.Windows.Forms.TextBox).Text = CType(TriggerPriceTextBox(), System.Windows.Forms.TextBox).Text & a.fn.퀒()
                                 End If
-                                If CType(큨(), System.Windows.Forms.TextBox).Text.Trim.Split("."c)(1).Length = 0 Then
-                                    CType(큨(), System.Windows.Forms.TextBox).Text = CType(큨(), System.Windows.Forms.TextBox).Text & a.fn.큃퀒()
+                                If CType(TriggerPriceTextBox(), System.Windows.Forms.TextBox).Text.Trim.Split("."c)(1).Length = 0 Then
+                                    CType(TriggerPriceTextBox(), System.Windows.Forms.TextBox).Text = CType(TriggerPriceTextBox(), System.Windows.Forms.TextBox).Text & a.fn.큃퀒()
                                 End If
                             Else
-                                CType(큨(), System.Windows.Forms.TextBox).Text = CType(큨(), System.Windows.Forms.TextBox).Text + a.fn.퀕퀥()
+                                CType(TriggerPriceTextBox(), System.Windows.Forms.TextBox).Text = CType(TriggerPriceTextBox(), System.Windows.Forms.TextBox).Text + a.fn.퀕퀥()
                             End If
                         End If
                     End If

@@ -806,19 +806,19 @@ Partial Class BuySellCashControl
         Return Nothing
     End Function
 
-    Friend Function 퀲() As Object
+    Friend Function ProtectionTextBox() As Object
         Return Nothing
     End Function
 
-    Friend Function 큣() As Object
+    Friend Function OrderTypeComboBox() As Object
         Return Nothing
     End Function
 
-    Friend Function 큨() As Object
+    Friend Function TriggerPriceTextBox() As Object
         Return Nothing
     End Function
 
-    Friend Function 큲() As Object
+    Friend Function PriceTextBox() As Object
         Return Nothing
     End Function
 

@@ -56,7 +56,7 @@ Namespace OrderEntry
                 If intErrorCode = 5 Then
                     ' Stays False if building or showing the popup throws, so a failure is handled
                     ' like the user choosing No.
-                    Dim isUserSelectedYes As Boolean = CType(False, Boolean)
+                    Dim isUserSelectedYes As Boolean = False
                     Dim dealerComment As String
                     Try
                         Dim objSurveillancePopup As SurveillancePopup = New CommonFrontEnd.View.SurveillancePopup(strValidationMessage, OnsurveillanceRisk)
@@ -86,9 +86,9 @@ Namespace OrderEntry
                     OnLogger(GetErrorCode.GET_ERR_DLR & dealerComment)
                     ' A "No", or a popup that failed to open, ends the save here and returns
                     ' False. The rejection and the dealer comment have already been logged.
-                    If Not isUserSelectedYes Then Return CType(False, Boolean)
+                    If Not isUserSelectedYes Then Return False
 
-                    Dim isOrderSuccessful As Boolean = CType(False, Boolean)
+                    Dim isOrderSuccessful As Boolean = False
                     If Not String.IsNullOrEmpty(m_objCashOrderEntry.OrderPrefSettings(UserBuySellSettings.BO_ENTITLED).Trim()) Then
                         ' Implicit String-to-Boolean conversion: the text must be "True"/"False"
                         ' or numeric, otherwise an InvalidCastException is thrown.
@@ -118,7 +118,7 @@ Namespace OrderEntry
                 End If
                 If blnEnquiry Then
 
-                    Dim isRememberOrderDetail As Boolean = CType(False, Boolean)
+                    Dim isRememberOrderDetail As Boolean = False
                     Dim strPrefNOD As String = GetErrorCode.GET_ERR_EMPTY_STRING
                     Dim strPrefAccount As String = GetErrorCode.GET_ERR_EMPTY_STRING
                     If Not String.IsNullOrEmpty(m_objCashOrderEntry.OrderPrefSettings(UserBuySellSettings.REMEMBER_LAST_ORDER_DTLS).Trim()) Then
@@ -183,7 +183,7 @@ Namespace OrderEntry
                         strPrefAccount = m_objCashOrderEntry.OrderPrefSettings(UserBuySellSettings.PREF_ACCOUNT).Trim()
                     End If
 
-                    Dim strbOSelected As Boolean = CType(False, Boolean)
+                    Dim strbOSelected As Boolean = False
                     If Not String.IsNullOrEmpty(m_objCashOrderEntry.OrderPrefSettings(UserBuySellSettings.BO_ENTITLED).Trim()) Then
                         strbOSelected = m_objCashOrderEntry.OrderPrefSettings(UserBuySellSettings.BO_ENTITLED).Trim()
                     End If
@@ -245,7 +245,7 @@ Namespace OrderEntry
                         ClearFields(False)
                     End If
                     MyBase.Hide()
-                    Return CType(False, Boolean)
+                    Return False
                 ElseIf m_objCashOrderEntry.OrderEntryState = EnumOrderEntryState.Submitted Then
                     ' A new order with the panel staying open: the flag and state are reset so the
                     ' next Enter can save again.
@@ -258,7 +258,7 @@ Namespace OrderEntry
 
                         ResetControlsForNextOrder()
                         setFocusOnControl()
-                        Return CType(False, Boolean)
+                        Return False
                     Else
                         If m_blnIsNeedToClearValues = False Then
                             ClearFields(False)
@@ -306,7 +306,7 @@ Namespace OrderEntry
                                             SetFocus(m_objMDIParentWindowsForm.Handle.ToInt64())
                                         End If
                                     End If
-                                    Return CType(blnEnquiry, Boolean)
+                                    Return blnEnquiry
                                 End If
                             End If
 
@@ -319,7 +319,7 @@ Namespace OrderEntry
                             Else
                                 If m_strActiveMDIChild = DERIVATIVES_SCREEN_FORMS_MULTILEG AndAlso m_objMultiLeg IsNot Nothing AndAlso m_objMultiLeg.Visibility = System.Windows.Visibility.Visible Then
                                     m_objMultiLeg.Focus()
-                                    Return CType(blnEnquiry, Boolean)
+                                    Return blnEnquiry
                                 End If
                                 m_strActiveMDIChild = GetErrorCode.GET_ERR_EMPTY_STRING
                                 If (Not m_objMDIParentWindowsForm.ActiveMdiChild Is Nothing) AndAlso (m_objMDIParentWindowsForm.ActiveMdiChild.Handle <> IntPtr.Zero) Then
@@ -344,7 +344,7 @@ Namespace OrderEntry
                     End If
                 End If
             End If
-            Return CType(blnEnquiry, Boolean)
+            Return blnEnquiry
 
         End Function
 
@@ -366,7 +366,7 @@ Namespace OrderEntry
             txtDisclosedQuantity.Text = GetErrorCode.GET_ERR_EMPTY_STRING
             Call EnableTextBoxes(True)
 
-            Dim blnRememberDataFromOrderPreference As Boolean = CType(False, Boolean)
+            Dim blnRememberDataFromOrderPreference As Boolean = False
             Dim strPrefNOD As String = GetErrorCode.GET_ERR_EMPTY_STRING
             Dim strPrefDMA As String = GetErrorCode.GET_ERR_EMPTY_STRING
             Dim strPrefBuyPorT As String = GetErrorCode.GET_ERR_EMPTY_STRING
@@ -386,12 +386,12 @@ Namespace OrderEntry
                 strPrefAccount = m_objCashOrderEntry.OrderPrefSettings(UserBuySellSettings.PREF_ACCOUNT).Trim()
             End If
 
-            Dim blnRememberBODetails As Boolean = CType(False, Boolean)
+            Dim blnRememberBODetails As Boolean = False
             If Not String.IsNullOrEmpty(m_objCashOrderEntry.OrderPrefSettings(UserBuySellSettings.REMEMBER_LAST_BO_DTLS).Trim()) Then
                 blnRememberBODetails = m_objCashOrderEntry.OrderPrefSettings(UserBuySellSettings.REMEMBER_LAST_BO_DTLS).Trim()
             End If
 
-            Dim blnIsEntitledForSubUser As Boolean = CType(False, Boolean)
+            Dim blnIsEntitledForSubUser As Boolean = False
             If Not String.IsNullOrEmpty(m_objCashOrderEntry.OrderPrefSettings(UserBuySellSettings.BO_ENTITLED).Trim()) Then
                 blnIsEntitledForSubUser = m_objCashOrderEntry.OrderPrefSettings(UserBuySellSettings.BO_ENTITLED).Trim()
             End If

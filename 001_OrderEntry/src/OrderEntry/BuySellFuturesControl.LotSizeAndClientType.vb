@@ -11,7 +11,7 @@ Partial Public Class BuySellFuturesControl
     Implements IBuySellControl
 
 #Region "Variable Declaration"
-    Private 큟퀙 As BusinessLogic
+    Private mobjBusinessLogic As BusinessLogic
     Private 큟큂 As Boolean
     Private mobjDerivativesOrderEntry As DerivativesOrderEntry
 
@@ -34,7 +34,7 @@ Partial Public Class BuySellFuturesControl
     Private Sub OnLotSizeChanged(ByVal e As Object, ByVal m As EventArgs)
         ' Raised before the quantity is recalculated, and only in this mode.
         If mobjDerivativesOrderEntry.Mode = BuySellControlBase.ORDERENTRYMODES.LIMITMODE_WITH_QUANTITY_IN_LOTS_AND_REMAINING_QUANTITY Then
-            RaiseEvent QuantityChanged(Me, 퀏.Text)
+            RaiseEvent QuantityChanged(Me, LotSizeTextBox.Text)
         End If
 
         If (Not mobjDerivativesOrderEntry.ContractInfo Is Nothing) Then
@@ -45,14 +45,14 @@ Partial Public Class BuySellFuturesControl
                 If (큱.Text <> Label_QUANTITY_TEXT) Then
                     큱.Text = Label_QUANTITY_TEXT
                 End If
-                ' NCDEX copies 퀏 unchanged but still takes the board lot for rounding.
+                ' NCDEX copies LotSizeTextBox unchanged but still takes the board lot for rounding.
                 If (mobjDerivativesOrderEntry.Exchange = Constants.General.EX_NCDEX) Then
-                    퀵.Text = 퀏.Text
+                    퀵.Text = LotSizeTextBox.Text
                     ' Fix drops any fraction of the lot size, e.g. 2.5 becomes 2.
                     intBoardLot = CInt(Fix(mobjDerivativesOrderEntry.ContractInfo.BoardLotQuantity))
                 Else
-                    If (Not String.IsNullOrEmpty(퀏.Text.Trim())) Then
-                        퀵.Text = CDbl(퀏.Text) * mobjDerivativesOrderEntry.ContractInfo.BoardLotQuantity
+                    If (Not String.IsNullOrEmpty(LotSizeTextBox.Text.Trim())) Then
+                        퀵.Text = CDbl(LotSizeTextBox.Text) * mobjDerivativesOrderEntry.ContractInfo.BoardLotQuantity
                         intBoardLot = CInt(Fix(mobjDerivativesOrderEntry.ContractInfo.BoardLotQuantity))
                     End If
                 End If
@@ -60,8 +60,8 @@ Partial Public Class BuySellFuturesControl
                 If (큱.Text <> Label_QUANTITY_TEXT) Then
                     큱.Text = Label_QUANTITY_TEXT
                 End If
-                If Not String.IsNullOrEmpty(퀏.Text.Trim()) Then
-                    퀵.Text = CDbl(퀏.Text) * mobjDerivativesOrderEntry.ContractInfo.BoardLotQuantity
+                If Not String.IsNullOrEmpty(LotSizeTextBox.Text.Trim()) Then
+                    퀵.Text = CDbl(LotSizeTextBox.Text) * mobjDerivativesOrderEntry.ContractInfo.BoardLotQuantity
                     intBoardLot = CInt(Fix(mobjDerivativesOrderEntry.ContractInfo.BoardLotQuantity))
                 End If
             ElseIf (mobjDerivativesOrderEntry.Exchange = Constants.General.EX_NSE AndAlso mobjDerivativesOrderEntry.Market = Constants.General.MKT_COMMODITIES) Then
@@ -70,8 +70,8 @@ Partial Public Class BuySellFuturesControl
                 End If
                 ' Only this branch checks IsNumeric, and it multiplies by TradingLot rather than
                 ' BoardLotQuantity.
-                If (Not String.IsNullOrEmpty(퀏.Text.Trim())) And (IsNumeric(퀏.Text.Trim())) Then
-                    퀵.Text = CDbl(퀏.Text) * mobjDerivativesOrderEntry.ContractInfo.TradingLot
+                If (Not String.IsNullOrEmpty(LotSizeTextBox.Text.Trim())) And (IsNumeric(LotSizeTextBox.Text.Trim())) Then
+                    퀵.Text = CDbl(LotSizeTextBox.Text) * mobjDerivativesOrderEntry.ContractInfo.TradingLot
                     intBoardLot = CInt(Fix(mobjDerivativesOrderEntry.ContractInfo.TradingLot))
                 End If
             ElseIf (mobjDerivativesOrderEntry.Exchange = Constants.General.EX_ZALVITRO AndAlso (mobjDerivativesOrderEntry.Market = Constants.General.MKT_DERIVATIVE)) Then
@@ -94,7 +94,7 @@ Partial Public Class BuySellFuturesControl
             ' Board-lot rounding below applies only to DGCX, NSE, ZALVITRO, USE or MCX orders in the
             ' currency or commodities markets; every other case, and MCX commodities, rounds to a
             ' lot of 1.
-            If (Not (큟퀙.EMS.GetExchangeId(큕.Text) <> Constants.General.EX_MCX_VALUE AndAlso 큟퀙.EMS.GetExchangeId(큕.Text) <> Constants.General.EX_DGCX_VALUE AndAlso 큟퀙.EMS.GetExchangeId(큕.Text) <> Constants.General.EX_NSE_VALUE AndAlso 큟퀙.EMS.GetExchangeId(큕.Text) <> Constants.General.EX_ZALVITRO_VALUE AndAlso 큟퀙.EMS.GetExchangeId(큕.Text) <> Global.큕.퀭.gobjSessionEMS.GetExchangeId(Constants.General.EX_USE) OrElse (큟퀙.EMS.GetMarketId(mobjDerivativesOrderEntry.Market) <> Constants.General.MKT_CURRENCY_VALUE AndAlso 큟퀙.EMS.GetMarketId(mobjDerivativesOrderEntry.Market) <> Constants.General.MKT_COMMODITIES_VALUE)) OrElse (큟퀙.EMS.GetExchangeId(큕.Text) = Constants.General.EX_MCX_VALUE AndAlso 큟퀙.EMS.GetMarketId(mobjDerivativesOrderEntry.Market) = Constants.General.MKT_COMMODITIES_VALUE)) Then
+            If (Not (mobjBusinessLogic.EMS.GetExchangeId(큕.Text) <> Constants.General.EX_MCX_VALUE AndAlso mobjBusinessLogic.EMS.GetExchangeId(큕.Text) <> Constants.General.EX_DGCX_VALUE AndAlso mobjBusinessLogic.EMS.GetExchangeId(큕.Text) <> Constants.General.EX_NSE_VALUE AndAlso mobjBusinessLogic.EMS.GetExchangeId(큕.Text) <> Constants.General.EX_ZALVITRO_VALUE AndAlso mobjBusinessLogic.EMS.GetExchangeId(큕.Text) <> Global.큕.퀭.gobjSessionEMS.GetExchangeId(Constants.General.EX_USE) OrElse (mobjBusinessLogic.EMS.GetMarketId(mobjDerivativesOrderEntry.Market) <> Constants.General.MKT_CURRENCY_VALUE AndAlso mobjBusinessLogic.EMS.GetMarketId(mobjDerivativesOrderEntry.Market) <> Constants.General.MKT_COMMODITIES_VALUE)) OrElse (mobjBusinessLogic.EMS.GetExchangeId(큕.Text) = Constants.General.EX_MCX_VALUE AndAlso mobjBusinessLogic.EMS.GetMarketId(mobjDerivativesOrderEntry.Market) = Constants.General.MKT_COMMODITIES_VALUE)) Then
                 intBoardLot = 1
             End If
 
@@ -106,9 +106,9 @@ Partial Public Class BuySellFuturesControl
                     dblPercent = CDbl(mobjDerivativesOrderEntry.OrderPrefSettings(19))
                 End If
                 If dblPercent > 0 Then
-                    If Not String.IsNullOrEmpty(퀏.Text.Trim()) Then
-                        Dim intSellQty As Integer = CLng(퀏.Text)
-                        Dim intPendingQty As Integer = CLng(퀏.Text)
+                    If Not String.IsNullOrEmpty(LotSizeTextBox.Text.Trim()) Then
+                        Dim intSellQty As Integer = CLng(LotSizeTextBox.Text)
+                        Dim intPendingQty As Integer = CLng(LotSizeTextBox.Text)
                         If dblPercent > 0 Then
                             ' Remaining quantity is the percentage of the entered quantity rounded
                             ' up to a whole board lot, e.g. 25% of 30 with lot 5 gives 7.5, then
@@ -124,7 +124,7 @@ Partial Public Class BuySellFuturesControl
                                         intPendingQty = intPendingQty + (intBoardLot - intMod)
                                     End If
                                 Else
-                                    intSellQty = CInt(퀏.Text)
+                                    intSellQty = CInt(LotSizeTextBox.Text)
                                 End If
                             End If
                             If intPendingQty > 0 Then
@@ -152,7 +152,7 @@ Partial Public Class BuySellFuturesControl
         End If
 
         ' PRO orders keep the previous back-office id so it can be restored when switching back.
-        If (퀲.Text = Constants.General.PRO) Then
+        If (ClientTypeTextBox.Text = Constants.General.PRO) Then
 
             'While doing Pro order, previous orders backoffice id should be set
             mstrTempBackOfficeId = BACKOFFICE_ID_OF_PREVIOUS_ORDER
@@ -185,14 +185,14 @@ Partial Public Class BuySellFuturesControl
             쿼.Enabled = True
 
             ' NRI clients are fixed to the CNC product.
-            If (퀲.Text.Trim.ToUpper = Constants.General.NRI.ToUpper) Then
-                큲.Text = Constants.General.PRODUCT_TYPE_CNC
-                큲.Enabled = False
+            If (ClientTypeTextBox.Text.Trim.ToUpper = Constants.General.NRI.ToUpper) Then
+                ProductTypeTextBox.Text = Constants.General.PRODUCT_TYPE_CNC
+                ProductTypeTextBox.Enabled = False
             Else
                 ' Administrators, employees and users with sub-users keep the current enabled
-                ' state of 큲.
-                If (Not 큟퀙.LoginDetails.UserType = Constants.UserBean.USER_TYPE_ADMINISTRATOR AndAlso Not 큟퀙.LoginDetails.UserType = Constants.UserBean.USER_TYPE_EMPLOYEE) AndAlso Not 큟퀙.LoginDetails.HasSubUsers Then
-                    큲.Enabled = SpeculativeUser
+                ' state of ProductTypeTextBox.
+                If (Not mobjBusinessLogic.LoginDetails.UserType = Constants.UserBean.USER_TYPE_ADMINISTRATOR AndAlso Not mobjBusinessLogic.LoginDetails.UserType = Constants.UserBean.USER_TYPE_EMPLOYEE) AndAlso Not mobjBusinessLogic.LoginDetails.HasSubUsers Then
+                    ProductTypeTextBox.Enabled = SpeculativeUser
                 End If
             End If
 

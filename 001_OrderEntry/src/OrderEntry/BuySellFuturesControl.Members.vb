@@ -1026,11 +1026,11 @@ Partial Class BuySellFuturesControl
 
     Friend WithEvents 쿼 As New GUI.cmpCombobox
 
-    Friend WithEvents 퀏 As New GUI.cmpTextbox
+    Friend WithEvents LotSizeTextBox As New GUI.cmpTextbox
 
     Friend WithEvents 퀐 As New GUI.cmpTextbox
 
-    Friend WithEvents 퀲 As New GUI.cmpTextbox
+    Friend WithEvents ClientTypeTextBox As New GUI.cmpTextbox
 
     Friend WithEvents 퀵 As New GUI.cmpTextbox
 
@@ -1038,7 +1038,7 @@ Partial Class BuySellFuturesControl
 
     Friend WithEvents 큱 As New GUI.cmpTextbox
 
-    Friend WithEvents 큲 As New GUI.cmpTextbox
+    Friend WithEvents ProductTypeTextBox As New GUI.cmpTextbox
 
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer

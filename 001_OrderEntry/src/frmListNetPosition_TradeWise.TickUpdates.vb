@@ -4,10 +4,10 @@ Partial Public Class frmListNetPosition_TradeWise
     Inherits GUI.cmpForm
 
     ''' <summary>
-    ''' 퀤큲 is set by RefreshNetPositions and cleared only after LoadColumnIndices has reread every
+    ''' mblnReloadColumnIndices is set by RefreshNetPositions and cleared only after LoadColumnIndices has reread every
     ''' column index, so indexes are refreshed once per reload.
     ''' </summary>
-    Private 퀤큲 As Boolean
+    Private mblnReloadColumnIndices As Boolean
     ''' <summary>
     ''' Holds the last tick price per tokenKey, written by ApplyTickToRow; a repeated key overwrites
     ''' the earlier price instead of adding a duplicate.
@@ -64,7 +64,7 @@ Partial Public Class frmListNetPosition_TradeWise
     ''' <summary>
     ''' Record count of the latest response that passed the success and length checks.
     ''' </summary>
-    Private 퀤큩 As Short
+    Private mshtResponseRecordCount As Short
 
     ''' <summary>
     ''' Writes a tick into one row: the price goes to column mshtPriceColumnIndex, and two profit or loss amounts go
@@ -263,17 +263,17 @@ Partial Public Class frmListNetPosition_TradeWise
     ''' set even when neither cash-margin mode is on and no reload happens.
     ''' </summary>
     Private Sub RefreshNetPositions()
-        퀤큲 = True
+        mblnReloadColumnIndices = True
         If CASH_MARGIN_ONE_FILE OrElse CASH_MARGIN_DIFF_FILE Then
             ListNetPositions(False, True, True, a.fn.퀈(), a.fn.퀈(), a.fn.퀈(), Nothing, a.fn.퀈())
         End If
     End Sub
     ''' <summary>
-    ''' Does nothing unless 퀤큲 is set. 퀤큡 and 퀤퀖 are looked up with the same name getter, so they
+    ''' Does nothing unless mblnReloadColumnIndices is set. 퀤큡 and 퀤퀖 are looked up with the same name getter, so they
     ''' always hold the same index.
     ''' </summary>
     Private Sub LoadColumnIndices()
-        If 퀤큲 Then
+        If mblnReloadColumnIndices Then
             Dim listIndexGetter As InheritedList.InheritedVirtualListfast = Me.FastUltraWebListView
             퀤퀙 = listIndexGetter.GetColumnIndex(a.fn.퀈큑())
             퀤큙 = listIndexGetter.GetColumnIndex(a.fn.큓퀧())
@@ -311,7 +311,7 @@ Partial Public Class frmListNetPosition_TradeWise
             퀤큇 = listIndexGetter.GetColumnIndex(a.fn.퀻퀰())
             퀤퀸 = listIndexGetter.GetColumnIndex(a.fn.퀻큊())
             listIndexGetter = Nothing
-            퀤큲 = False
+            mblnReloadColumnIndices = False
         End If
     End Sub
 
@@ -343,7 +343,7 @@ Partial Public Class frmListNetPosition_TradeWise
                                         ' redraws once, not once per cell.
                                         Dim lastUltrawebRow As Integer = 0
                                         lastUltrawebRow = Me.FastUltraWebListView.GetItemCount() - 1
-                                        퀤큩 = rhTotal.numberOfRecords
+                                        mshtResponseRecordCount = rhTotal.numberOfRecords
                                         If rowIndex > -1 Then
                                             updateExisting = True
                                         End If
@@ -451,7 +451,7 @@ Partial Public Class frmListNetPosition_TradeWise
                                             End If
                                             Dim lastUltrawebRow As Integer = 0
                                             lastUltrawebRow = Me.FastUltraWebListView.GetItemCount() - 1
-                                            퀤큩 = rhTotal.numberOfRecords
+                                            mshtResponseRecordCount = rhTotal.numberOfRecords
                                             ' A rowIndex of -1 or less is only logged on this
                                             ' path; no row is inserted.
                                             If rowIndex > -1 Then

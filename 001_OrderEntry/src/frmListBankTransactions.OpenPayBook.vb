@@ -656,15 +656,15 @@ Partial Public Class frmListBankTransactions
     End Function
 
     ''' <summary>
-    ''' 퀡큁 is cleared when the tab gains focus and set on a mouse press.
+    ''' mblnTabMouseDown is cleared when the tab gains focus and set on a mouse press.
     ''' </summary>
     Private Sub tabSelectedOrders_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
-        퀡큁 = False
+        mblnTabMouseDown = False
 
     End Sub
 
     Private Sub tabSelectedOrders_MouseDown(ByVal sender As Object, ByVal e As System.EventArgs)
-        퀡큁 = True
+        mblnTabMouseDown = True
 
     End Sub
 

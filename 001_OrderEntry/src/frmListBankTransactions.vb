@@ -62,8 +62,8 @@ Partial Public Class frmListBankTransactions
     Private 퀡퀥 As Short
     Private mshtTotalQtyColumnIndex As Short
     Private mshtTotalPendingQtyColumnIndex As Short
-    Private 퀡큥 As String
-    Private 퀡큁 As Boolean
+    Private mstrRemarksColumnName As String
+    Private mblnTabMouseDown As Boolean
 
     Private Declare Function SetFocus Lib "user32" (ByVal hwnd As IntPtr) As IntPtr
 
@@ -251,9 +251,9 @@ Partial Public Class frmListBankTransactions
     End Sub
 
     Protected Overrides Function ProcessCmdKey(ByRef msg As System.Windows.Forms.Message, ByVal keyData As System.Windows.Forms.Keys) As Boolean
-        ' Returning True marks Delete as handled, so no control on the form receives it unless 퀡큁
+        ' Returning True marks Delete as handled, so no control on the form receives it unless mblnTabMouseDown
         ' is True.
-        If keyData = Keys.Delete AndAlso Not 퀡큁 Then
+        If keyData = Keys.Delete AndAlso Not mblnTabMouseDown Then
             Return True
         Else
             Return MyBase.ProcessCmdKey(msg, keyData)
@@ -502,7 +502,7 @@ Partial Public Class frmListBankTransactions
 
                             SetLabelsWithoutValues()
 
-                            Me.lvBankTrans.SetMessageForOrderBook(lstrCurrentRecord, Global.큕.퀭.gobjOrderRemarks, 퀡큥)
+                            Me.lvBankTrans.SetMessageForOrderBook(lstrCurrentRecord, Global.큕.퀭.gobjOrderRemarks, mstrRemarksColumnName)
                             ' Column indexes are re-read after the new book is set, so they refer
                             ' to the columns it carries.
                             SetColumnIndexes()

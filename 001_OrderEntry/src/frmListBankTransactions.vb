@@ -208,7 +208,7 @@ Partial Public Class frmListBankTransactions
             End Try
             Try
                 If CType(lobjAppSettingsReader.GetValue(a.fn.퀝퀱(), GetType(System.Boolean)), System.Boolean) Then
-                    CType(lvBankTrans, FasTradeListview.VirtualObjectListView).CheckBoxes = True
+                    lvBankTrans.CheckBoxes = True
                 End If
             Catch ex As Exception
             End Try
@@ -371,7 +371,7 @@ Partial Public Class frmListBankTransactions
                     ' Focus moves only after a full listing that produced rows, so single-record
                     ' updates never take focus.
                     If pobjRecordHelper Is Nothing Then
-                        If CType(lvBankTrans, FasTradeListview.VirtualObjectListView).GetItemCount > 0 Then
+                        If lvBankTrans.GetItemCount > 0 Then
                             Me.lvBankTrans.Focus()
                         End If
                     End If
@@ -641,7 +641,7 @@ Partial Public Class frmListBankTransactions
 
                 ' With at most one row, the message replaces the list and the running total
                 ' restarts from the totals record instead of being added to.
-                If Not (CType(lvTrades, FasTradeListview.VirtualObjectListView).GetItemCount > 1) Then
+                If Not (lvTrades.GetItemCount > 1) Then
                     CompleteRecord.setField(0, 4, CStr(-1))
                     If CompleteRecord.records.Length > 5 Then
                         ' Builds a totals record from the text after the last separator. If no
@@ -662,7 +662,7 @@ Partial Public Class frmListBankTransactions
                     If llstrTotalValu.Length > 0 Then
                         Try
                             Me.lvTrades.SuspendLayout()
-                            CType(lvTrades, FasTradeListview.VirtualObjectListView).BeginUpdate()
+                            lvTrades.BeginUpdate()
                             llngItemNo = 0
 
                             Try
@@ -685,7 +685,7 @@ Partial Public Class frmListBankTransactions
                             ' of 250.25 shows 1250.75.
                             Dim lintCurrentValue As Double = CType(Me.lvTrades.GetItemAt(llngItemNo, lintLvlColumnIndex), Double)
                             mdecTradesTotalValue = CDec(mdecTradesTotalValue + lintCurrentValue)
-                            sbarCount.Text = a.fn.퀝큔() & CStr(CType(Me.lvTrades, FasTradeListview.VirtualObjectListView).GetItemCount)
+                            sbarCount.Text = a.fn.퀝큔() & CStr(Me.lvTrades.GetItemCount)
                             sbarValue.Text = a.fn.퀝퀳() & CStr(mdecTradesTotalValue)
                         Catch ex As Exception
 
@@ -693,7 +693,7 @@ Partial Public Class frmListBankTransactions
 
                         ' These run outside the inner Try, so the list resumes drawing even when
                         ' the insert or the totals fail.
-                        CType(Me.lvTrades, FasTradeListview.VirtualObjectListView).EndUpdate()
+                        Me.lvTrades.EndUpdate()
                         Me.lvTrades.ResumeLayout(True)
 
                     End If

@@ -125,9 +125,9 @@ Partial Public Class frmListNetPosition
                 blnNew = True
                 ' New rows are read and written through the ...New list methods; existing rows use
                 ' the plain ones. Both paths must use the same kind of method for the same row.
-                objModel = CType(lvwList, FasTradeListview.VirtualObjectListView).GetModelObjectNew(intRowNo)
+                objModel = lvwList.GetModelObjectNew(intRowNo)
             Else
-                objModel = CType(lvwList, FasTradeListview.VirtualObjectListView).GetModelObject(intRowNo)
+                objModel = lvwList.GetModelObject(intRowNo)
             End If
             If objModel IsNot Nothing Then
                 ' LTP display decimals are 2, or 4 for currency rows, whenever a row is found; the

@@ -578,16 +578,16 @@ Partial Public Class frmListNetPosition_TradeWise
     ''' cell throws here, because nothing catches it.
     ''' </summary>
     Public Function GetTotMTM() As Double
-        If CType(lstNetPosition, FasTradeListview.VirtualObjectListView).GetItemCount() > 0 Then
+        If lstNetPosition.GetItemCount() > 0 Then
             Dim token As Object
             Dim CalcFutureValue As Integer = 2
             Dim intcount As Integer = 0
             Dim strNetPL As String
             Dim dblNetPL As Double
             Dim dblTotMTM As Double
-            For intcount = 0 To CType(lstNetPosition, FasTradeListview.VirtualObjectListView).GetItemCount() - 1
+            For intcount = 0 To lstNetPosition.GetItemCount() - 1
                 With lstNetPosition
-                    token = CType(lstNetPosition, FasTradeListview.VirtualObjectListView).GetModelObject(intcount)
+                    token = lstNetPosition.GetModelObject(intcount)
                     If mintValuePriceColumnNo <> -999 Then
                         strNetPL = .GetValueOfObjectAt(token, mintValuePriceColumnNo).Trim
                         dblNetPL = IIf(strNetPL.Length > 0, strNetPL, 0)

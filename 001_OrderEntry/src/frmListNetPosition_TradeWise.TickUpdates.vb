@@ -88,9 +88,9 @@ Partial Public Class frmListNetPosition_TradeWise
             End If
             If isNewRecord Then
                 useNew = True
-                obj = CType(Me.FastUltraWebListView, FasTradeListview.VirtualObjectListView).GetModelObjectNew(rowIndex)
+                obj = Me.FastUltraWebListView.GetModelObjectNew(rowIndex)
             Else
-                obj = CType(Me.FastUltraWebListView, FasTradeListview.VirtualObjectListView).GetModelObject(rowIndex)
+                obj = Me.FastUltraWebListView.GetModelObject(rowIndex)
             End If
             If Not obj Is Nothing Then
                 mktvalue = PRICE_DECIMALS
@@ -178,8 +178,8 @@ Partial Public Class frmListNetPosition_TradeWise
                 ' While the list is filtered, ItemsChanged is detached so these cell writes do not
                 ' re-enter CalcIncomingTick. It is reattached below under the same condition,
                 ' after the writes.
-                If CType(Me.FastUltraWebListView, FasTradeListview.ObjectListView).Filtered Then
-                    RemoveHandler CType(Me.FastUltraWebListView, FasTradeListview.ObjectListView).ItemsChanged, AddressOf CalcIncomingTick
+                If Me.FastUltraWebListView.Filtered Then
+                    RemoveHandler Me.FastUltraWebListView.ItemsChanged, AddressOf CalcIncomingTick
                 End If
                 If marketType = Constants.General.MKT_CURRENCY_VALUE Then
                     If useNew Then
@@ -246,8 +246,8 @@ Partial Public Class frmListNetPosition_TradeWise
                         End If
                     End If
                 End If
-                If CType(Me.FastUltraWebListView, FasTradeListview.ObjectListView).Filtered Then
-                    AddHandler CType(Me.FastUltraWebListView, FasTradeListview.ObjectListView).ItemsChanged, AddressOf CalcIncomingTick
+                If Me.FastUltraWebListView.Filtered Then
+                    AddHandler Me.FastUltraWebListView.ItemsChanged, AddressOf CalcIncomingTick
                 End If
                 ' The list is virtual, so the row is repainted explicitly once all its cells are
                 ' set.
@@ -336,8 +336,8 @@ Partial Public Class frmListNetPosition_TradeWise
                                 Try
                                     Try
                                         'added to prevent underlying icher collection from messing
-                                        If CType(Me.FastUltraWebListView, FasTradeListview.ObjectListView).Filtered Then
-                                            RemoveHandler CType(Me.FastUltraWebListView, FasTradeListview.ObjectListView).ItemsChanged, AddressOf CalcIncomingTick
+                                        If Me.FastUltraWebListView.Filtered Then
+                                            RemoveHandler Me.FastUltraWebListView.ItemsChanged, AddressOf CalcIncomingTick
                                         End If
                                         ' Updates are suspended around the change so the list
                                         ' redraws once, not once per cell.
@@ -361,12 +361,12 @@ Partial Public Class frmListNetPosition_TradeWise
                                             End Try
                                             Me.FastUltraWebListView.EndUpdate()
                                             Me.FastUltraWebListView.ResumeLayout(True)
-                                            If CType(Me.FastUltraWebListView, FasTradeListview.ObjectListView).Filtered Then
-                                                AddHandler CType(Me.FastUltraWebListView, FasTradeListview.ObjectListView).ItemsChanged, AddressOf CalcIncomingTick
+                                            If Me.FastUltraWebListView.Filtered Then
+                                                AddHandler Me.FastUltraWebListView.ItemsChanged, AddressOf CalcIncomingTick
                                             End If
                                         Else
-                                            If CType(Me.FastUltraWebListView, FasTradeListview.ObjectListView).Filtered Then
-                                                RemoveHandler CType(Me.FastUltraWebListView, FasTradeListview.ObjectListView).ItemsChanged, AddressOf CalcIncomingTick
+                                            If Me.FastUltraWebListView.Filtered Then
+                                                RemoveHandler Me.FastUltraWebListView.ItemsChanged, AddressOf CalcIncomingTick
                                             End If
                                             Me.FastUltraWebListView.SuspendLayout()
                                             Me.FastUltraWebListView.BeginUpdate()
@@ -381,8 +381,8 @@ Partial Public Class frmListNetPosition_TradeWise
                                             End If
                                             Me.FastUltraWebListView.EndUpdate()
                                             Me.FastUltraWebListView.ResumeLayout(True)
-                                            If CType(Me.FastUltraWebListView, FasTradeListview.ObjectListView).Filtered Then
-                                                AddHandler CType(Me.FastUltraWebListView, FasTradeListview.ObjectListView).ItemsChanged, AddressOf CalcIncomingTick
+                                            If Me.FastUltraWebListView.Filtered Then
+                                                AddHandler Me.FastUltraWebListView.ItemsChanged, AddressOf CalcIncomingTick
                                             Else
                                                 ' Totals are recomputed on insert only when the list
                                                 ' is not filtered. In the filtered case the
@@ -446,8 +446,8 @@ Partial Public Class frmListNetPosition_TradeWise
                                     Try
                                         Try
                                             'added to prevent underlying icher collection from messing
-                                            If CType(Me.FastUltraWebListView, FasTradeListview.ObjectListView).Filtered Then
-                                                RemoveHandler CType(Me.FastUltraWebListView, FasTradeListview.ObjectListView).ItemsChanged, AddressOf CalcIncomingTick
+                                            If Me.FastUltraWebListView.Filtered Then
+                                                RemoveHandler Me.FastUltraWebListView.ItemsChanged, AddressOf CalcIncomingTick
                                             End If
                                             Dim lastUltrawebRow As Integer = 0
                                             lastUltrawebRow = Me.FastUltraWebListView.GetItemCount() - 1
@@ -481,8 +481,8 @@ Partial Public Class frmListNetPosition_TradeWise
                                                 AdjustAvgPrcDecimal()
                                                 Me.FastUltraWebListView.EndUpdate()
                                                 Me.FastUltraWebListView.ResumeLayout(True)
-                                                If CType(Me.FastUltraWebListView, FasTradeListview.ObjectListView).Filtered Then
-                                                    AddHandler CType(Me.FastUltraWebListView, FasTradeListview.ObjectListView).ItemsChanged, AddressOf CalcIncomingTick
+                                                If Me.FastUltraWebListView.Filtered Then
+                                                    AddHandler Me.FastUltraWebListView.ItemsChanged, AddressOf CalcIncomingTick
                                                 End If
                                             Else
                                                 Logger.WriteLog(a.fn.퀻퀟() & updateExisting)

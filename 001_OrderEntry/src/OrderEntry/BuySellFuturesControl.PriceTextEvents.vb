@@ -202,7 +202,7 @@ Partial Public Class BuySellFuturesControl
                     checkBoxChecked = True
 
                 ElseIf m_BusinessLogic.EMS.GetMarketId(m_derivativesOEForm.Market) = Constants.General.MKT_CURRENCY_VALUE AndAlso m_BusinessLogic.EMS.GetExchangeId(m_derivativesOEForm.Exchange) = Constants.General.EX_ZALVITRO_VALUE Then
-                    priceValueText.Text = CType(CType(actualPrice, Double) - tickSize, String)
+                    priceValueText.Text = CType(actualPrice - tickSize, String)
 
                     checkBoxChecked = True
                 End If

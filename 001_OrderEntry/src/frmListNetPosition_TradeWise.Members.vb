@@ -686,22 +686,22 @@ Partial Public Class frmListNetPosition_TradeWise
     End Property
 
     ''' <summary>The panels of the status strip that the totals are written to, under the names the window's code reads them by.</summary>
-    Private ReadOnly Property 쿼 As New ToolStripStatusLabel
+    Private ReadOnly Property BuyQtyStatusLabel As New ToolStripStatusLabel
 
-    Private ReadOnly Property 퀏 As New ToolStripStatusLabel
+    Private ReadOnly Property NetQtyStatusLabel As New ToolStripStatusLabel
 
     Private Function 퀔(ParamArray ByVal args() As Object) As Object
         Return Nothing
     End Function
 
     ''' <summary>The form's list, under the name this code calls.</summary>
-    Private Function 퀭() As InheritedList.InheritedVirtualListfast
+    Private Function GetNetPositionList() As InheritedList.InheritedVirtualListfast
         Return lstNetPosition
     End Function
 
     Friend 퀰 As Object
 
-    Private ReadOnly Property 퀵 As New ToolStripStatusLabel
+    Private ReadOnly Property NetValueStatusLabel As New ToolStripStatusLabel
 
     Private Function 퀿(ParamArray ByVal args() As Object) As Object
         Return Nothing
@@ -713,13 +713,13 @@ Partial Public Class frmListNetPosition_TradeWise
         Return Nothing
     End Function
 
-    Private ReadOnly Property 큞 As New ToolStripStatusLabel
+    Private ReadOnly Property BuyValueStatusLabel As New ToolStripStatusLabel
 
-    Private ReadOnly Property 큣 As New ToolStripStatusLabel
+    Private ReadOnly Property SellValueStatusLabel As New ToolStripStatusLabel
 
     Private ReadOnly Property 클 As New ToolStripStatusLabel
 
-    Private ReadOnly Property 큵 As New ToolStripStatusLabel
+    Private ReadOnly Property SellQtyStatusLabel As New ToolStripStatusLabel
 
     ''' <summary>The blank text and the column names of the selected rows' exchange and token.</summary>
     Friend NotInheritable Class CommonFunctions

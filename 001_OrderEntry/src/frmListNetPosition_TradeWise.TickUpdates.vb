@@ -12,14 +12,14 @@ Partial Public Class frmListNetPosition_TradeWise
     ''' Holds the last tick price per tokenKey, written by ApplyTickToRow; a repeated key overwrites
     ''' the earlier price instead of adding a duplicate.
     ''' </summary>
-    Private 퀤큆 As Hashtable
+    Private mobjLastTickPrices As Hashtable
     ''' <summary>
     ''' Cached column indexes filled by LoadColumnIndices. ApplyTickToRow treats a negative index as
     ''' "column not shown" and skips that read or write.
     ''' </summary>
     Private 퀤퀙 As Short
     Private 퀤큙 As Short
-    Private 퀤큡 As Short
+    Private mshtMarketColumnIndex As Short
     Private 퀤큳 As Short
     Private 퀤큪 As Short
     Private 퀤퀽 As Short
@@ -27,11 +27,11 @@ Partial Public Class frmListNetPosition_TradeWise
     Private 퀤큘 As Short
     Private 퀤퀕 As Short
     Private 퀤퀡 As Short
-    Private 퀤퀴 As Short
-    Private 퀤큛 As Short
+    Private mshtBuyQtyColumnIndex As Short
+    Private mshtBuyValueColumnIndex As Short
     Private 퀤퀜 As Short
-    Private 퀤큹 As Short
-    Private 퀤퀒 As Short
+    Private mshtSellQtyColumnIndex As Short
+    Private mshtSellValueColumnIndex As Short
     Private 퀤퀝 As Short
     Private 퀤퀠 As Short
     Private 퀤큐 As Short
@@ -77,7 +77,7 @@ Partial Public Class frmListNetPosition_TradeWise
         Dim useNew As Boolean = False
         Dim cpvalue As String = a.fn.퀒()
         Dim cpmktType As Integer = 0
-        ' Price decimals default to PRICE_DECIMALS and become 4 only when column 퀤큡 holds the
+        ' Price decimals default to PRICE_DECIMALS and become 4 only when column mshtMarketColumnIndex holds the
         ' currency market type. Profit or loss is always formatted with 2 decimals.
         Dim mktvalue As Integer = PRICE_DECIMALS
         Try
@@ -94,7 +94,7 @@ Partial Public Class frmListNetPosition_TradeWise
             End If
             If Not obj Is Nothing Then
                 mktvalue = PRICE_DECIMALS
-                cpvalue = listView.GetValueOfObjectAt(obj, 퀤큡)
+                cpvalue = listView.GetValueOfObjectAt(obj, mshtMarketColumnIndex)
                 If IsNumeric(cpvalue) Then
                     cpmktType = CInt(cpvalue)
                 End If
@@ -120,7 +120,7 @@ Partial Public Class frmListNetPosition_TradeWise
                 ' multiplier. Derivative rows use price difference times quantity only. Example,
                 ' not a derivative: price 105, entry 100, qty 2, lot 50, multiplier 1 gives
                 ' (105-100)*2*50 = 500. With qty -2 it gives (100-105)*2*50 = -500.
-                If listView.GetValueOfObjectAt(obj, 퀤큡) <> Constants.General.MKT_DERIVATIVE_VALUE Then
+                If listView.GetValueOfObjectAt(obj, mshtMarketColumnIndex) <> Constants.General.MKT_DERIVATIVE_VALUE Then
                     If firstQty > 0 Then
                         firstValue = ((CDbl(price) - firstValue) * Math.Abs(firstQty) * CDbl(lotSize)) * multiplier
                     ElseIf firstQty < 0 Then
@@ -170,10 +170,10 @@ Partial Public Class frmListNetPosition_TradeWise
                     End If
                 End If
                 'Find Hashtable Item
-                If 퀤큆.Contains(tokenKey) Then
-                    퀤큆(tokenKey) = price
+                If mobjLastTickPrices.Contains(tokenKey) Then
+                    mobjLastTickPrices(tokenKey) = price
                 Else
-                    퀤큆.Add(tokenKey, price)
+                    mobjLastTickPrices.Add(tokenKey, price)
                 End If
                 ' While the list is filtered, ItemsChanged is detached so these cell writes do not
                 ' re-enter CalcIncomingTick. It is reattached below under the same condition,
@@ -269,7 +269,7 @@ Partial Public Class frmListNetPosition_TradeWise
         End If
     End Sub
     ''' <summary>
-    ''' Does nothing unless mblnReloadColumnIndices is set. 퀤큡 and 퀤퀖 are looked up with the same name getter, so they
+    ''' Does nothing unless mblnReloadColumnIndices is set. mshtMarketColumnIndex and 퀤퀖 are looked up with the same name getter, so they
     ''' always hold the same index.
     ''' </summary>
     Private Sub LoadColumnIndices()
@@ -277,7 +277,7 @@ Partial Public Class frmListNetPosition_TradeWise
             Dim listIndexGetter As InheritedList.InheritedVirtualListfast = Me.FastUltraWebListView
             퀤퀙 = listIndexGetter.GetColumnIndex(a.fn.퀈큑())
             퀤큙 = listIndexGetter.GetColumnIndex(a.fn.큓퀧())
-            퀤큡 = listIndexGetter.GetColumnIndex(a.fn.퀈큪())
+            mshtMarketColumnIndex = listIndexGetter.GetColumnIndex(a.fn.퀈큪())
             퀤큳 = listIndexGetter.GetColumnIndex(a.fn.쿼큷())
             퀤큪 = listIndexGetter.GetColumnIndex(a.fn.퀈큷())
             퀤퀽 = listIndexGetter.GetColumnIndex(a.fn.큖퀻())
@@ -285,11 +285,11 @@ Partial Public Class frmListNetPosition_TradeWise
             퀤큘 = listIndexGetter.GetColumnIndex(a.fn.퀖큳())
             퀤퀕 = listIndexGetter.GetColumnIndex(a.fn.퀖퀽())
             퀤퀡 = listIndexGetter.GetColumnIndex(a.fn.퀖퀕())
-            퀤퀴 = listIndexGetter.GetColumnIndex(a.fn.퀖큘())
-            퀤큛 = listIndexGetter.GetColumnIndex(a.fn.큋퀔())
+            mshtBuyQtyColumnIndex = listIndexGetter.GetColumnIndex(a.fn.퀖큘())
+            mshtBuyValueColumnIndex = listIndexGetter.GetColumnIndex(a.fn.큋퀔())
             퀤퀜 = listIndexGetter.GetColumnIndex(a.fn.퀖퀴())
-            퀤큹 = listIndexGetter.GetColumnIndex(a.fn.퀖퀡())
-            퀤퀒 = listIndexGetter.GetColumnIndex(a.fn.큋퀚())
+            mshtSellQtyColumnIndex = listIndexGetter.GetColumnIndex(a.fn.퀖퀡())
+            mshtSellValueColumnIndex = listIndexGetter.GetColumnIndex(a.fn.큋퀚())
             퀤퀝 = listIndexGetter.GetColumnIndex(a.fn.퀻퀐())
             퀤퀠 = listIndexGetter.GetColumnIndex(a.fn.퀻큺())
             퀤큐 = listIndexGetter.GetColumnIndex(a.fn.퀻큲())

@@ -115,10 +115,10 @@ Partial Public Class frmFastOrderEntryPanel
         txtQty.SelectAll()
     End Sub
 
-    Private Sub txtQty_KeyPress(ByVal e As Object, ByVal m As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtQty_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         Try
             Dim qtyBox As TextBox
-            qtyBox = e
+            qtyBox = sender
 
             ' For currency, MCX commodities and ZALVITRO commodities, quantities step one unit at a
             ' time. This overwrites the _LotSize field, so the value stays 1 for later calls too.
@@ -126,7 +126,7 @@ Partial Public Class frmFastOrderEntryPanel
                 _LotSize = 1
             End If
 
-            If m.KeyCode = Keys.Down Then
+            If e.KeyCode = Keys.Down Then
                 If qtyBox.Text.Trim.Length > 0 Then
                     If Not CInt(qtyBox.Text) = _LotSize Then
                         ' Down keeps a quantity of exactly one lot; otherwise it takes the lot
@@ -142,7 +142,7 @@ Partial Public Class frmFastOrderEntryPanel
                 End If
 
 
-            ElseIf m.KeyCode = Keys.Up Then
+            ElseIf e.KeyCode = Keys.Up Then
                 ' Up has no empty check, so blank text makes CInt throw and the key is only
                 ' logged. With lot 50, 120 gives 3.4 → 150 and 125 gives 3.5 → 200.
                 qtyBox.Text = CInt((CInt(qtyBox.Text) / _LotSize) + 1) * _LotSize
@@ -153,7 +153,7 @@ Partial Public Class frmFastOrderEntryPanel
         End Try
     End Sub
 
-    Private Sub SetDisclosedQty(ByVal e As Object, ByVal m As System.Windows.Forms.KeyEventArgs) Handles Me.VisibleChanged
+    Private Sub SetDisclosedQty(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.VisibleChanged
         Dim GridRows As Integer = 0
         Dim DeductPrice As Integer = 1
 
@@ -310,10 +310,10 @@ Partial Public Class frmFastOrderEntryPanel
 
     End Sub
 
-    Private Sub TxtPrice_KeyDown(ByVal e As Object, ByVal m As System.Windows.Forms.KeyEventArgs)
+    Private Sub TxtPrice_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         Try
             Dim txtPriceVal As TextBox
-            txtPriceVal = e
+            txtPriceVal = sender
             Dim doubleTickSize As Double = 0
 
             Dim doublePriceVal As Double = 0
@@ -324,11 +324,11 @@ Partial Public Class frmFastOrderEntryPanel
             Dim helpingKeyPressed As Boolean = False
             ' Unlike the commodity check below, this suppresses + and - in every market whenever
             ' the currency flag is set.
-            If _isCurrencyTwoTicksDisabled AndAlso (m.KeyCode = Keys.Subtract OrElse m.KeyCode = Keys.Add) Then
-                m.Handled = True
+            If _isCurrencyTwoTicksDisabled AndAlso (e.KeyCode = Keys.Subtract OrElse e.KeyCode = Keys.Add) Then
+                e.Handled = True
             End If
-            If _Market = Constants.General.MKT_COMMODITIES_VALUE AndAlso _isCommodityTwoTicksDisabled AndAlso (m.KeyCode = Keys.Subtract OrElse m.KeyCode = Keys.Add) Then
-                m.Handled = True
+            If _Market = Constants.General.MKT_COMMODITIES_VALUE AndAlso _isCommodityTwoTicksDisabled AndAlso (e.KeyCode = Keys.Subtract OrElse e.KeyCode = Keys.Add) Then
+                e.Handled = True
             End If
             If _Market = Constants.General.MKT_CURRENCY_VALUE Then
 
@@ -354,7 +354,7 @@ Partial Public Class frmFastOrderEntryPanel
             End If
 
             ' Ctrl with an arrow key steps four ticks instead of one.
-            If doubleTickSize > 0 AndAlso m.KeyCode = Keys.Down AndAlso (m.Modifiers = Keys.Control OrElse m.Modifiers = Keys.ControlKey) Then
+            If doubleTickSize > 0 AndAlso e.KeyCode = Keys.Down AndAlso (e.Modifiers = Keys.Control OrElse e.Modifiers = Keys.ControlKey) Then
                 ' Ctrl+Down leaves a price of exactly one tick unchanged, except in currency.
                 If Not doublePriceVal = doubleTickSize OrElse isCurrency Then
                     If CDbl(symbolname) > 6 Then
@@ -366,11 +366,11 @@ Partial Public Class frmFastOrderEntryPanel
                     End If
                     textEventAllow = True
                 End If
-            ElseIf doubleTickSize > 0 AndAlso m.KeyCode = Keys.Up AndAlso (m.Modifiers = Keys.Control OrElse m.Modifiers = Keys.ControlKey) Then
+            ElseIf doubleTickSize > 0 AndAlso e.KeyCode = Keys.Up AndAlso (e.Modifiers = Keys.Control OrElse e.Modifiers = Keys.ControlKey) Then
 
                 txtPriceVal.Text = doublePriceVal + (doubleTickSize * 4)
                 textEventAllow = True
-            ElseIf doubleTickSize > 0 AndAlso m.KeyCode = Keys.Down Then
+            ElseIf doubleTickSize > 0 AndAlso e.KeyCode = Keys.Down Then
                 ' Substring requires symbolname to have at least 3 characters. This branch does
                 ' not set textEventAllow, so the decimal padding below is skipped.
                 If _Market = Constants.General.MKT_DERIVATIVE_VALUE AndAlso _ExchangeId = Constants.General.EX_ZALVITRO_VALUE AndAlso symbolname.Substring(symbolname.Length - 3) = Constants.General.PE_OPTION_FULLFORM Then
@@ -408,7 +408,7 @@ Partial Public Class frmFastOrderEntryPanel
                         End If
                     End If
                 End If
-            ElseIf doubleTickSize > 0 AndAlso m.KeyCode = Keys.Up Then
+            ElseIf doubleTickSize > 0 AndAlso e.KeyCode = Keys.Up Then
                 txtPriceVal.Text = doublePriceVal + doubleTickSize
 
                 textEventAllow = True
@@ -480,10 +480,10 @@ Partial Public Class frmFastOrderEntryPanel
                             txtPriceVal.Text = txtPriceVal.Text + Constants.General.INCLUDES_DECIMAL_FOUR_TIMES
                         End If
                     End If
-                ElseIf (m.KeyCode = Keys.Up OrElse m.KeyCode = Keys.Down) AndAlso (_ExchangeId = Constants.General.EX_ZALVITRO_VALUE AndAlso _Market = Constants.General.MKT_COMMODITIES_VALUE) Then
+                ElseIf (e.KeyCode = Keys.Up OrElse e.KeyCode = Keys.Down) AndAlso (_ExchangeId = Constants.General.EX_ZALVITRO_VALUE AndAlso _Market = Constants.General.MKT_COMMODITIES_VALUE) Then
                     If Not (CDbl(txtPriceVal.Text.Trim) = 0) Then
 
-                        If m.KeyCode = Keys.Down Then
+                        If e.KeyCode = Keys.Down Then
                             ' Down rounds to a whole number here, since Math.Round has no digits
                             ' argument. Up rounds to a tick multiple at two decimals.
                             txtPriceVal.Text = Math.Round(doublePriceVal - doubleTickSize)
@@ -536,7 +536,7 @@ Partial Public Class frmFastOrderEntryPanel
                         End If
                     End If
                 Else
-                    If CDbl(txtPriceVal.Text.Trim) <> 0 AndAlso (m.KeyCode = Keys.Up OrElse m.KeyCode = Keys.Down) Then
+                    If CDbl(txtPriceVal.Text.Trim) <> 0 AndAlso (e.KeyCode = Keys.Up OrElse e.KeyCode = Keys.Down) Then
 
                         ' Other markets snap to the nearest tick at two decimals. With tick 0.05,
                         ' 100.07 gives 2001.4 → 2001 → 100.05.
@@ -558,7 +558,7 @@ Partial Public Class frmFastOrderEntryPanel
                     End If
                     ' A price stepped to zero is shown as the blank price, using the currency form
                     ' in the currency market.
-                    If CDbl(txtPriceVal.Text.Trim) = 0 AndAlso (m.KeyCode = Keys.Up OrElse m.KeyCode = Keys.Down) Then
+                    If CDbl(txtPriceVal.Text.Trim) = 0 AndAlso (e.KeyCode = Keys.Up OrElse e.KeyCode = Keys.Down) Then
                         If _Market = Constants.General.MKT_CURRENCY_VALUE Then
                             txtPriceVal.Text = GetCurrencyBlankPrice()
                         Else

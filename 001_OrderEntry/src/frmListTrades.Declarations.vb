@@ -430,14 +430,14 @@ Partial Public Class frmListTrades
     ''' <param name="e"></param>
     ''' <param name="m"></param>
     ''' <remarks></remarks>
-    Private Sub HandleKeyDown(ByVal e As Object, ByVal m As System.Windows.Forms.KeyEventArgs) _
+    Private Sub HandleKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) _
                         Handles Me.KeyDown
 
         ' Escape and Delete both clear FORM_EXPLICIT_CLOSE, but only Escape closes the form, and
         ' only when SetMultiFrmOnwer is Nothing.
-        If m.KeyCode = Keys.Escape OrElse m.KeyCode = Keys.Delete Then
+        If e.KeyCode = Keys.Escape OrElse e.KeyCode = Keys.Delete Then
             FORM_EXPLICIT_CLOSE = False
-            If m.KeyCode = Keys.Escape Then
+            If e.KeyCode = Keys.Escape Then
                 If SetMultiFrmOnwer Is Nothing Then
                     If Not IS_SCREEN_IN_MINIMIZED_STATE Then
                         ' The form leaves SECONDARY_FORMS before closing; a minimized screen is
@@ -471,13 +471,13 @@ Partial Public Class frmListTrades
         Else
             ' Arrow keys leave FORM_EXPLICIT_CLOSE and LAST_FORM_TYPE unchanged; any other key
             ' sets both before the branches below run.
-            If Not (m.KeyCode = Keys.Up OrElse m.KeyCode = Keys.Down OrElse m.KeyCode = Keys.Left OrElse m.KeyCode = Keys.Right) Then
+            If Not (e.KeyCode = Keys.Up OrElse e.KeyCode = Keys.Down OrElse e.KeyCode = Keys.Left OrElse e.KeyCode = Keys.Right) Then
                 FORM_EXPLICIT_CLOSE = True
                 LAST_FORM_TYPE = FormName.PopUpScreen
             End If
-            If m.Control AndAlso m.KeyCode = Keys.Tab Then
+            If e.Control AndAlso e.KeyCode = Keys.Tab Then
                 CloseMinimizedScreen(True)
-            ElseIf m.KeyCode = Keys.F5 Then
+            ElseIf e.KeyCode = Keys.F5 Then
                 ' TO DISPLAY F5 SCREEN
                 큕.퀭.큕(dockmanger, _blnFindTrades)
                 ' If _blnFindTrades is set after SetDefaultFilterValues, focus goes to the
@@ -488,10 +488,10 @@ Partial Public Class frmListTrades
                 Else
                     Me.Activate()
                 End If
-                m.Handled = True
+                e.Handled = True
 
                 'CTRL + F toggles to filter
-            ElseIf (m.Modifiers = Keys.Control AndAlso m.KeyCode = Keys.F) Then
+            ElseIf (e.Modifiers = Keys.Control AndAlso e.KeyCode = Keys.F) Then
                 ' ItemsChanged is subscribed when filtering turns on and removed when it turns
                 ' off. Status text and totals therefore update only while filtering, and this
                 ' toggle never attaches the handler twice.
@@ -516,10 +516,10 @@ Partial Public Class frmListTrades
 
                 ' Alt with the Menu key does nothing and Shift combinations are not forwarded.
                 ' Every other key goes to the parent's key-mapped functions.
-                If m.Alt AndAlso m.KeyCode = Keys.Menu Then
-                ElseIf Not m.Shift Then
+                If e.Alt AndAlso e.KeyCode = Keys.Menu Then
+                ElseIf Not e.Shift Then
 
-                    gfrmMDIMain.CallKeyMappedFunction(m)
+                    gfrmMDIMain.CallKeyMappedFunction(e)
 
                 End If
 

@@ -6,11 +6,11 @@ Partial Public Class frmProfile
 
 #Region " Member List "
     ''' <summary>
-    ''' 큊퀪 is set True only by OnNewProfile. 큊퀢 is True after a successful view or edit save.
+    ''' mblnNewProfile is set True only by OnNewProfile. mblnProfileLoaded is True after a successful view or edit save.
     ''' Together they pick the save call and the tab branch.
     ''' </summary>
-    Private 큊퀪 As Boolean
-    Private 큊퀢 As Boolean
+    Private mblnNewProfile As Boolean
+    Private mblnProfileLoaded As Boolean
     ''' <summary>
     ''' This holds the id of the loaded profile, or empty. mstrLoadedProfileName holds its last loaded or saved name.
     ''' </summary>
@@ -50,8 +50,8 @@ Partial Public Class frmProfile
     End Sub
 
     Private Sub frmProfile_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
-        Me.큊퀢 = False
-        Me.큊퀪 = False
+        Me.mblnProfileLoaded = False
+        Me.mblnNewProfile = False
         Me.mstrLoadedProfileId = String.Empty
         Me.mstrLoadedProfileName = String.Empty
         Me.txtProfileName.Text = String.Empty
@@ -279,8 +279,8 @@ Partial Public Class frmProfile
         Catch ex As Exception
 
             MyMessage.Show(ex.Message, Global.큕.퀭.gstrApplicationName, Me.Text, CustomDialogIcons.Warning)
-            Me.큊퀪 = False
-            Me.큊퀢 = False
+            Me.mblnNewProfile = False
+            Me.mblnProfileLoaded = False
             Me.mstrLoadedProfileId = String.Empty
             Me.Cursor = Cursors.Default
             Exit Sub
@@ -295,8 +295,8 @@ Partial Public Class frmProfile
             MyMessage.Show(response.Substring(1), Global.큕.퀭.gstrApplicationName, Me.Text, CustomDialogIcons.Warning)
             Me.mstrLoadedProfileId = String.Empty
             Me.mstrLoadedProfileName = String.Empty
-            Me.큊퀪 = False
-            Me.큊퀢 = False
+            Me.mblnNewProfile = False
+            Me.mblnProfileLoaded = False
             ClearTextBoxes(Me.pnlProfileDetails.Controls)
             Exit Sub
 
@@ -308,8 +308,8 @@ Partial Public Class frmProfile
         ' mstrLoadedProfileName becomes the baseline the tab handlers compare the name box against.
         Me.mstrLoadedProfileId = item.PFID
         Me.mstrLoadedProfileName = item.PFName
-        Me.큊퀪 = False
-        Me.큊퀢 = True
+        Me.mblnNewProfile = False
+        Me.mblnProfileLoaded = True
         ' This must stay after FillTextBoxes, which reads from mobjResponseRecord.
         Me.mobjResponseRecord = Nothing
 
@@ -324,8 +324,8 @@ Partial Public Class frmProfile
     Private Sub OnNewProfile(ByVal sender As Object, ByVal e As EventArgs)
 
         Me.lstProfiles.SelectedItems.Clear()
-        Me.큊퀪 = True
-        Me.큊퀢 = False
+        Me.mblnNewProfile = True
+        Me.mblnProfileLoaded = False
         Me.txtPFDescription.Enabled = True
         Me.txtPFName.Enabled = True
         Me.txtPFName.Focus()
@@ -357,7 +357,7 @@ Partial Public Class frmProfile
 
             Me.Cursor = Cursors.WaitCursor
 
-            If Me.큊퀪 Then
+            If Me.mblnNewProfile Then
 
                 ' A new profile sends only name and description, in slots 0 and 1. Slots 2 and 3
                 ' stay Nothing.
@@ -387,13 +387,13 @@ Partial Public Class frmProfile
 
             Try
 
-                If Me.큊퀪 = True Then
+                If Me.mblnNewProfile = True Then
 
                     response = Global.큕.퀭.큕(Constants.ProfileBean.SERVLET_ADD_PROFILE, names, values, False, Nothing, False, String.Empty)
 
                 Else
 
-                    If Me.큊퀢 = True Then
+                    If Me.mblnProfileLoaded = True Then
 
                         response = Global.큕.퀭.큕(Constants.ProfileBean.SERVLET_EDIT_PROFILE, names, values, False, Nothing, False, String.Empty)
 
@@ -417,9 +417,9 @@ Partial Public Class frmProfile
 
                 MyMessage.Show(Me.mobjResponseRecord.getField(0, 1), Global.큕.퀭.gstrApplicationName, Me.Text, CustomDialogIcons.Information)
 
-                If Me.큊퀪 Then
+                If Me.mblnNewProfile Then
 
-                    Me.큊퀢 = False
+                    Me.mblnProfileLoaded = False
                     ' Row 2 of the add response gives the new id in field 0 and the value for txtPFROWSTATE in
                     ' field 1. The profile is added to the list here, with no new search.
                     Me.mstrLoadedProfileId = Me.mobjResponseRecord.getField(2, 0)
@@ -465,7 +465,7 @@ Partial Public Class frmProfile
 
                     End If
 
-                    Me.큊퀢 = True
+                    Me.mblnProfileLoaded = True
 
                 End If
 
@@ -498,8 +498,8 @@ Partial Public Class frmProfile
 
         ' Both flags are cleared before the prompt, so declining still leaves no profile in add or
         ' edit state.
-        Me.큊퀪 = False
-        Me.큊퀢 = False
+        Me.mblnNewProfile = False
+        Me.mblnProfileLoaded = False
 
         If Me.lstProfiles.SelectedItems.Count <= 0 Then
 
@@ -569,8 +569,8 @@ Partial Public Class frmProfile
 
     Private Sub OnCancel(ByVal sender As Object, ByVal e As EventArgs)
 
-        Me.큊퀪 = False
-        Me.큊퀢 = False
+        Me.mblnNewProfile = False
+        Me.mblnProfileLoaded = False
 
         Me.mstrLoadedProfileId = String.Empty
         Me.mstrLoadedProfileName = String.Empty
@@ -606,9 +606,9 @@ Partial Public Class frmProfile
 
     Private Sub ShowGeneralTab()
 
-        ' With 큊퀪 cleared, the other tab handlers update their controls only if 큊퀢 is True, which
+        ' With mblnNewProfile cleared, the other tab handlers update their controls only if mblnProfileLoaded is True, which
         ' it is not right after an add.
-        Me.큊퀪 = False
+        Me.mblnNewProfile = False
 
     End Sub
 
@@ -635,9 +635,9 @@ Partial Public Class frmProfile
 
         Me.Cursor = Cursors.WaitCursor
 
-        ' After an add, 큊퀪 stays True and mstrLoadedProfileId holds the id the server returned, so this branch also
+        ' After an add, mblnNewProfile stays True and mstrLoadedProfileId holds the id the server returned, so this branch also
         ' serves a just-saved profile. If neither flag is set, the control is left unchanged.
-        If Me.큊퀪 Then
+        If Me.mblnNewProfile Then
 
             Me.ctlListContractMargin.ShowContractMargin = True
             Me.ctlListContractMargin.ProfileName = Me.txtPFName.Text.Trim
@@ -645,7 +645,7 @@ Partial Public Class frmProfile
 
         Else
 
-            If Me.큊퀢 Then
+            If Me.mblnProfileLoaded Then
 
                 Me.ctlListContractMargin.ShowContractMargin = False
                 Me.ctlListContractMargin.ProfileName = Me.txtPFName.Text.Trim
@@ -680,7 +680,7 @@ Partial Public Class frmProfile
 
         Me.Cursor = Cursors.WaitCursor
 
-        If Me.큊퀪 Then
+        If Me.mblnNewProfile Then
 
             Me.ctlListRightLimits.ShowRightsLimits = True
             Me.ctlListRightLimits.ProfileName = Me.txtPFName.Text.Trim()
@@ -688,7 +688,7 @@ Partial Public Class frmProfile
 
         Else
 
-            If Me.큊퀢 Then
+            If Me.mblnProfileLoaded Then
 
                 Me.ctlListRightLimits.ShowRightsLimits = False
                 Me.ctlListRightLimits.ProfileName = Me.txtPFName.Text.Trim()
@@ -723,14 +723,14 @@ Partial Public Class frmProfile
 
         Me.Cursor = Cursors.WaitCursor
 
-        If Me.큊퀪 Then
+        If Me.mblnNewProfile Then
 
             Me.ctlListTradingRights.ShowTradingRights = True
             Me.ctlListTradingRights.ProfileName = Me.txtPFName.Text.Trim()
             Me.ctlListTradingRights.ProfileId = Me.mstrLoadedProfileId
 
         Else
-            If Me.큊퀢 Then
+            If Me.mblnProfileLoaded Then
 
                 Me.ctlListTradingRights.ShowTradingRights = False
                 Me.ctlListTradingRights.ProfileName = Me.txtPFName.Text.Trim()
@@ -763,7 +763,7 @@ Partial Public Class frmProfile
 
         Me.Cursor = Cursors.WaitCursor
 
-        If Me.큊퀪 Then
+        If Me.mblnNewProfile Then
 
             Me.ctlListMarkToMarket.ShowMarkToMarket = True
             Me.ctlListMarkToMarket.ProfileName = Me.txtPFName.Text.Trim
@@ -771,7 +771,7 @@ Partial Public Class frmProfile
 
         Else
 
-            If Me.큊퀢 Then
+            If Me.mblnProfileLoaded Then
 
                 Me.ctlListMarkToMarket.ShowMarkToMarket = False
                 Me.ctlListMarkToMarket.ProfileName = Me.txtPFName.Text.Trim
@@ -804,8 +804,8 @@ Partial Public Class frmProfile
 
         End If
 
-        ' Unlike the other tabs, this one takes mstrLoadedProfileName rather than the name box text and ignores 큊퀪
-        ' and 큊퀢. It clears Id and UserId before loading.
+        ' Unlike the other tabs, this one takes mstrLoadedProfileName rather than the name box text and ignores mblnNewProfile
+        ' and mblnProfileLoaded. It clears Id and UserId before loading.
         Me.ctlUserConfigurationDetails.Id = String.Empty
         Me.ctlUserConfigurationDetails.UserId = String.Empty
         Me.ctlUserConfigurationDetails.ProfileId = Me.mstrLoadedProfileId

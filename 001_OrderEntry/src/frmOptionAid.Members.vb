@@ -382,23 +382,23 @@ Partial Class frmOptionAid
 
     Friend WithEvents vPaper As New GUI.cmpTextbox
 
-    Friend 쿻 As Object
+    Friend Slider4 As Object
 
-    Friend 쿽 As Object
+    Friend Numeric2 As Object
 
-    Friend 퀇 As Object
+    Friend Slider2 As Object
 
-    Friend 퀋 As Object
+    Friend Slider1 As Object
 
-    Friend 퀫퀯 As Object
+    Friend chartTotals As Object
 
-    Friend 퀳 As Object
+    Friend Numeric3 As Object
 
-    Friend 큒 As Object
+    Friend Slider3 As Object
 
-    Friend 큔 As Object
+    Friend Numeric4 As Object
 
-    Friend 크 As Object
+    Friend Numeric1 As Object
 
     ''' <summary>The form's contract selector, under the name the option code reads it by.</summary>
     Friend ReadOnly Property ContractSelector As Global.ContractSelector.ContractSelector

@@ -9,31 +9,31 @@ Partial Class frmOptionAid
     ''' fraction.
     ''' </summary>
     Private Sub SyncSlider1FromNumeric(ByVal sender As Object, ByVal e As System.EventArgs)
-        퀋.Value = CInt(크.Value)
+        Slider1.Value = CInt(Numeric1.Value)
     End Sub
     Private Sub SyncNumeric1FromSlider(ByVal sender As Object, ByVal e As System.EventArgs)
-        크.Value = 퀋.Value
+        Numeric1.Value = Slider1.Value
     End Sub
 
     Private Sub SyncSlider2FromNumeric(ByVal sender As Object, ByVal e As System.EventArgs)
-        퀇.Value = CInt(쿽.Value)
+        Slider2.Value = CInt(Numeric2.Value)
     End Sub
     Private Sub SyncNumeric2FromSlider(ByVal sender As Object, ByVal e As System.EventArgs)
-        쿽.Value = 퀇.Value
+        Numeric2.Value = Slider2.Value
     End Sub
 
     Private Sub SyncSlider3FromNumeric(ByVal sender As Object, ByVal e As System.EventArgs)
-        큒.Value = CInt(퀳.Value)
+        Slider3.Value = CInt(Numeric3.Value)
     End Sub
     Private Sub SyncNumeric3FromSlider(ByVal sender As Object, ByVal e As System.EventArgs)
-        퀳.Value = 큒.Value
+        Numeric3.Value = Slider3.Value
     End Sub
 
     Private Sub SyncSlider4FromNumeric(ByVal sender As Object, ByVal e As System.EventArgs)
-        쿻.Value = CInt(큔.Value)
+        Slider4.Value = CInt(Numeric4.Value)
     End Sub
     Private Sub SyncNumeric4FromSlider(ByVal sender As Object, ByVal e As System.EventArgs)
-        큔.Value = 쿻.Value
+        Numeric4.Value = Slider4.Value
     End Sub
 
 #End Region
@@ -47,9 +47,9 @@ Partial Class frmOptionAid
     Private Sub ShowTotals(ByVal xValues1() As Double, ByVal yValues1() As Double, ByVal xValues2() As Double, ByVal yValues2() As Double, ByVal xValues3() As Double, ByVal yValues3() As Double)
         Try
             ' The y array is wrapped so each point gets a single Y value.
-            If 퀫퀯.Series(a.fn.큶퀑()) IsNot Nothing Then 퀫퀯.Series(a.fn.큶퀑()).Points.DataBindXY(xValues1, {yValues1})
-            If 퀫퀯.Series(a.fn.큶큷()) IsNot Nothing Then 퀫퀯.Series(a.fn.큶큷()).Points.DataBindXY(xValues2, {yValues2})
-            If 퀫퀯.Series(a.fn.큶큑()) IsNot Nothing Then 퀫퀯.Series(a.fn.큶큑()).Points.DataBindXY(xValues3, {yValues3})
+            If chartTotals.Series(a.fn.큶퀑()) IsNot Nothing Then chartTotals.Series(a.fn.큶퀑()).Points.DataBindXY(xValues1, {yValues1})
+            If chartTotals.Series(a.fn.큶큷()) IsNot Nothing Then chartTotals.Series(a.fn.큶큷()).Points.DataBindXY(xValues2, {yValues2})
+            If chartTotals.Series(a.fn.큶큑()) IsNot Nothing Then chartTotals.Series(a.fn.큶큑()).Points.DataBindXY(xValues3, {yValues3})
         Catch ex As Exception
             ' Message and stack trace are written as two separate log entries.
             Infrastructure.Logger.WriteLog(a.fn.퀹큅() + ex.Message)

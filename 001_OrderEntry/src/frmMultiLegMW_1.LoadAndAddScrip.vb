@@ -680,7 +680,7 @@ Partial Public Class frmMultiLegMW_1
                 Try
                     ' A non-numeric exchange or market id throws on conversion and is shown as an
                     ' error dialog.
-                    DisplayMarketStatistics(CType(pstrExchangeId, Integer), CType(pstrMarketId, Integer), CType(msfrmMarketStatistics, Object), Me, Me.ParentForm, CONST_COMMENT12, CONST_BLANK, CONST_BLANK, CONST_BLANK, CONST_BLANK, False, True)
+                    DisplayMarketStatistics(CType(pstrExchangeId, Integer), CType(pstrMarketId, Integer), msfrmMarketStatistics, Me, Me.ParentForm, CONST_COMMENT12, CONST_BLANK, CONST_BLANK, CONST_BLANK, CONST_BLANK, False, True)
                 Catch ex As Exception
                     ' The cursor is reset in the handler and again after the Try, so it is
                     ' restored on both paths.

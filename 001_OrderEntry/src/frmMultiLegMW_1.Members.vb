@@ -961,7 +961,7 @@ Partial Class frmMultiLegMW_1
         Return Nothing
     End Function
 
-    Friend Function 큡() As Object
+    Friend Function ContractDetailsMenuItem() As Object
         Return Nothing
     End Function
 

@@ -239,7 +239,7 @@ Partial Public Class frmMultiLegMW_1
 
         ' When the header is hidden, the item text is left as it was.
         If 퀭().HeaderVisible Then
-            큡().Text = GUI.ButtonText.CONTRACT_DETAILS
+            ContractDetailsMenuItem().Text = GUI.ButtonText.CONTRACT_DETAILS
         End If
     End Sub
 

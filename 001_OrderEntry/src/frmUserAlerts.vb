@@ -157,15 +157,15 @@ Partial Public Class frmUserAlerts
         ' For a percentage box, a digit is rejected if the text with that digit appended would
         ' exceed 100, e.g. "10" plus "5" gives 105 and is blocked, while "10" plus "0" gives 100
         ' and is kept.
-        If (CType(sender, Object).Tag IsNot Nothing) Then
-            If Not CType(sender, Object).Text = FECEmptyText AndAlso IsNumeric(e.KeyChar) Then
-                If CType(sender, Object).Tag.ToUpper = PERCENTAGE_TAG.ToUpper AndAlso CLng(CType(sender, Object).Text & e.KeyChar) > 100 Then
+        If (sender.Tag IsNot Nothing) Then
+            If Not sender.Text = FECEmptyText AndAlso IsNumeric(e.KeyChar) Then
+                If sender.Tag.ToUpper = PERCENTAGE_TAG.ToUpper AndAlso CLng(sender.Text & e.KeyChar) > 100 Then
                     e.Handled = True
                 End If
             End If
         End If
         ' A minus sign is accepted only while the box is empty, so it can only lead the value.
-        If CType(sender, Object).Text = FECEmptyText Then
+        If sender.Text = FECEmptyText Then
             If e.KeyChar = "-"c Then
                 e.Handled = False
             End If
@@ -260,7 +260,7 @@ Partial Public Class frmUserAlerts
             If Not sender Is Nothing Then
                 ' The sender is activated first and this form last, which leaves this window in
                 ' front.
-                CType(sender, Object).Activate()
+                sender.Activate()
             End If
             Visible = True
             Activate()

@@ -290,7 +290,7 @@ Partial Public Class frmOrderSlicing
             Return False
         End If
 
-        If CStr(cmbOrderType.Text) = Constants.General.ORDER_TYPE_SL Then
+        If cmbOrderType.Text = Constants.General.ORDER_TYPE_SL Then
             ' Stop-loss prices go through the generic price validator: 0 up to 9999999999, at most
             ' 2 decimals.
             strCurrentMessage = Utilities.UtilityValidateChar.ValidatePrice(txtPrice.Text, 9999999999.0, 0, 2, True)

@@ -386,18 +386,15 @@ lblnLoop:
     End Function
 
     Public Function MessageBox_Show(ByVal calledFrom As Form, ByVal text As String, ByVal caption As String, ByVal icon As Windows.Forms.MessageBoxIcon) As Windows.Forms.DialogResult
-        Dim ret As Windows.Forms.DialogResult = MessageBox_Show(calledFrom, text, caption, "", MessageBoxButtons.OK, icon)
-        Return ret
+        Return MessageBox_Show(calledFrom, text, caption, "", MessageBoxButtons.OK, icon)
     End Function
 
     Public Function MessageBox_Show(ByVal calledFrom As Form, ByVal text As String, ByVal caption As String, ByVal title As String, ByVal icon As Windows.Forms.MessageBoxIcon) As Windows.Forms.DialogResult
-        Dim ret As Windows.Forms.DialogResult = MessageBox_Show(calledFrom, text, caption, "", MessageBoxButtons.OK, icon)
-        Return ret
+        Return MessageBox_Show(calledFrom, text, caption, "", MessageBoxButtons.OK, icon)
     End Function
 
     Public Function MessageBox_Show(ByVal calledFrom As Form, ByVal text As String, ByVal caption As String, ByVal buttons As Windows.Forms.MessageBoxButtons, ByVal icon As Windows.Forms.MessageBoxIcon) As Windows.Forms.DialogResult
-        Dim ret As Windows.Forms.DialogResult = MessageBox_Show(calledFrom, text, caption, "", buttons, icon)
-        Return ret
+        Return MessageBox_Show(calledFrom, text, caption, "", buttons, icon)
     End Function
 
     Public Function MessageBox_Show(ByVal calledFrom As Form, ByVal text As String, ByVal caption As String, ByVal title As String, ByVal buttons As Windows.Forms.MessageBoxButtons, ByVal icon As Windows.Forms.MessageBoxIcon) As Windows.Forms.DialogResult

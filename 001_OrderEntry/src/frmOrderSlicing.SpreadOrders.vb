@@ -643,8 +643,7 @@ Partial Public Class frmOrderSlicing
     ''' the end is before the start. The week arguments have no effect on minute intervals.
     ''' </summary>
     Private Function TimeDifference() As Integer
-        Dim intDifference As Integer = DateDiff(DateInterval.Minute, dtpStartTime.Value, dtpEndTime.Value, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1)
-        Return intDifference
+        Return DateDiff(DateInterval.Minute, dtpStartTime.Value, dtpEndTime.Value, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1)
     End Function
 #End Region
     ''' <summary>

@@ -28,7 +28,7 @@ Partial Public Class frmMDI
     <System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining Or System.Runtime.CompilerServices.MethodImplOptions.NoOptimization)>
     <System.Security.SecurityCritical>
     <HandleProcessCorruptedStateExceptions>
-    Private Sub frmMDI_Load(ByVal e As Object, ByVal m As EventArgs) Handles MyBase.Load
+    Private Sub frmMDI_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         Dim fullScreenSetting As Boolean
         Dim appSettingsReader As New AppSettingsReader()
         Dim isBottomBarVisible As Boolean = False

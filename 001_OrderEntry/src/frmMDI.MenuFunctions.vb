@@ -491,7 +491,7 @@ Partial Public Class frmMDI
         Me.Cursor = Cursors.Default
     End Sub
     'ChangePWD
-    Private Sub ChangePWD(ByVal e As Object, ByVal m As EventArgs)
+    Private Sub ChangePWD(ByVal sender As Object, ByVal e As EventArgs)
         ' Menu-handler overload. The KeyEventArgs version does not read its argument, so Nothing
         ' is passed.
         ChangePWD(Nothing)
@@ -502,7 +502,7 @@ Partial Public Class frmMDI
         objChangePwd.ShowDialog()
     End Sub
 
-    Private Sub ChangeTransPWD(ByVal e As Object, ByVal m As EventArgs)
+    Private Sub ChangeTransPWD(ByVal sender As Object, ByVal e As EventArgs)
         ChangeTransPWD(Nothing)
     End Sub
     'ChangeTransPWD
@@ -517,11 +517,11 @@ Partial Public Class frmMDI
     End Sub
 
 
-    Private Sub UserDeposit(ByVal e As Object, ByVal m As EventArgs)
+    Private Sub UserDeposit(ByVal sender As Object, ByVal e As EventArgs)
         OpenUserDeposit(Nothing)
     End Sub
 
-    Private Sub UserUnderDeposit(ByVal e As Object, ByVal m As EventArgs)
+    Private Sub UserUnderDeposit(ByVal sender As Object, ByVal e As EventArgs)
         UserUnderDeposit(Nothing)
     End Sub
 
@@ -557,7 +557,7 @@ Partial Public Class frmMDI
         lobjListUserDeposit.Activate()
     End Sub
 
-    Private Sub mnuOpenActivityLog(ByVal e As Object, ByVal m As EventArgs)
+    Private Sub mnuOpenActivityLog(ByVal sender As Object, ByVal e As EventArgs)
         OpenActivityLog(Nothing)
     End Sub
     ''Open Activity Log
@@ -590,7 +590,7 @@ Partial Public Class frmMDI
 
 
     'Download SLBBhavcopy
-    Private Sub SLBBhavCopy(ByVal e As Object, ByVal m As EventArgs)
+    Private Sub SLBBhavCopy(ByVal sender As Object, ByVal e As EventArgs)
         SLBBhavCopy(Nothing)
     End Sub
     'Download SLBBhavcopy
@@ -606,7 +606,7 @@ Partial Public Class frmMDI
         Me.Cursor = Cursors.Default
     End Sub
     'NseSecurityKeyMap
-    Private Sub NseSecurityKeyMap(ByVal e As Object, ByVal m As EventArgs)
+    Private Sub NseSecurityKeyMap(ByVal sender As Object, ByVal e As EventArgs)
         NseSecurityKeyMap(Nothing)
     End Sub
 
@@ -626,7 +626,7 @@ Partial Public Class frmMDI
         End If
     End Sub
 
-    Private Sub NseCurrencyKeyMap(ByVal e As Object, ByVal m As EventArgs)
+    Private Sub NseCurrencyKeyMap(ByVal sender As Object, ByVal e As EventArgs)
         NseCurrencyKeyMap(Nothing)
     End Sub
     'NseCurrencyKeyMap
@@ -646,7 +646,7 @@ Partial Public Class frmMDI
         End If
     End Sub
 
-    Private Sub mnuOpenKeyMap(ByVal e As Object, ByVal m As EventArgs)
+    Private Sub mnuOpenKeyMap(ByVal sender As Object, ByVal e As EventArgs)
         OpenKeyMap(Nothing)
     End Sub
 #End Region

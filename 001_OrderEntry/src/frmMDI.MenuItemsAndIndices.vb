@@ -25,7 +25,7 @@ Partial Public Class frmMDI 'The mdi containing all the forms
     Dim miHelpApplictionProcessId As Integer
 
 #Region "MCX Contract Search"
-    Private Sub MenuItem12_Click(ByVal e As Object, ByVal m As EventArgs)
+    Private Sub MenuItem12_Click(ByVal sender As Object, ByVal e As EventArgs)
         OpenMcxContractSearch(Nothing)
     End Sub
     Private Sub OpenMcxContractSearch(ByVal e As KeyEventArgs)
@@ -40,7 +40,7 @@ Partial Public Class frmMDI 'The mdi containing all the forms
 #End Region
 
 #Region "DGCX Contract Search"
-    Private Sub MenuItem14_Click(ByVal e As Object, ByVal m As EventArgs)
+    Private Sub MenuItem14_Click(ByVal sender As Object, ByVal e As EventArgs)
         OpenDgcxContractSearch(Nothing)
     End Sub
     Private Sub OpenDgcxContractSearch(ByVal e As KeyEventArgs)
@@ -53,7 +53,7 @@ Partial Public Class frmMDI 'The mdi containing all the forms
 #End Region
 
 #Region "User Configuration"
-    Private Sub MenuItem15_Click(ByVal e As Object, ByVal m As EventArgs)
+    Private Sub MenuItem15_Click(ByVal sender As Object, ByVal e As EventArgs)
         Openuserconfig(Nothing)
     End Sub
 
@@ -73,12 +73,12 @@ Partial Public Class frmMDI 'The mdi containing all the forms
 
 
 #Region "Sms/Mail Aleart"
-    Private Sub MenuItem15_Click1(ByVal e As Object, ByVal m As EventArgs)
+    Private Sub MenuItem15_Click1(ByVal sender As Object, ByVal e As EventArgs)
         msgtype = True
         OpenAdminUserAlertMessages(Nothing)
     End Sub
 
-    Private Sub mnuSmsMailAlert_Click(ByVal e As Object, ByVal m As EventArgs)
+    Private Sub mnuSmsMailAlert_Click(ByVal sender As Object, ByVal e As EventArgs)
         OpenAdminUseralertMessage(Nothing)
     End Sub
 
@@ -172,7 +172,7 @@ Partial Public Class frmMDI 'The mdi containing all the forms
 #End Region
 
 #Region "NMCE Data Rectification"
-    Private Sub MenuItem16_Click(ByVal e As Object, ByVal m As EventArgs)
+    Private Sub MenuItem16_Click(ByVal sender As Object, ByVal e As EventArgs)
         OpenErrorRectification(Nothing)
     End Sub
 
@@ -248,7 +248,7 @@ Partial Public Class frmMDI 'The mdi containing all the forms
 
 #Region "Custom Formula"
 
-    Private Sub MenuItem28_Click(ByVal e As Object, ByVal m As EventArgs)
+    Private Sub MenuItem28_Click(ByVal sender As Object, ByVal e As EventArgs)
         OpenFormula(Nothing)
     End Sub
     Private Sub OpenFormula(ByVal e As KeyEventArgs)
@@ -269,7 +269,7 @@ Partial Public Class frmMDI 'The mdi containing all the forms
 
 
 #Region "Portfolio"
-    Private Sub mnuPortPosition_Click(ByVal e As Object, ByVal m As EventArgs)
+    Private Sub mnuPortPosition_Click(ByVal sender As Object, ByVal e As EventArgs)
         OpenPortPosition(Nothing)
     End Sub
 
@@ -293,7 +293,7 @@ Partial Public Class frmMDI 'The mdi containing all the forms
     End Sub
 
 
-    Private Sub mnuPortfolio_Click(ByVal e As Object, ByVal m As EventArgs)
+    Private Sub mnuPortfolio_Click(ByVal sender As Object, ByVal e As EventArgs)
         OpenPortfolio(Nothing)
     End Sub
 
@@ -316,7 +316,7 @@ Partial Public Class frmMDI 'The mdi containing all the forms
 #End Region
 
 #Region "Portfolio Mapping"
-    Private Sub mnuPortfolioMapping_Click(ByVal e As Object, ByVal m As EventArgs)
+    Private Sub mnuPortfolioMapping_Click(ByVal sender As Object, ByVal e As EventArgs)
         OpenPortfoliomapping(Nothing)
     End Sub
 
@@ -639,7 +639,7 @@ Partial Public Class frmMDI 'The mdi containing all the forms
 #End Region
 
 #Region "KeyMap"
-    Private Sub MenuItem24_Click(ByVal e As Object, ByVal m As EventArgs)
+    Private Sub MenuItem24_Click(ByVal sender As Object, ByVal e As EventArgs)
         OpenFormMasterKeyMap(Nothing)
     End Sub
 
@@ -770,7 +770,7 @@ Partial Public Class frmMDI 'The mdi containing all the forms
 #End Region
 
 #Region "Bank Account Event"
-    Private Sub mnuBank_Click(ByVal e As Object, ByVal m As EventArgs)
+    Private Sub mnuBank_Click(ByVal sender As Object, ByVal e As EventArgs)
         OpenBankAccount(Nothing)
     End Sub
 #End Region

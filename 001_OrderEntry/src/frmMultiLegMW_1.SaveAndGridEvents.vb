@@ -274,7 +274,7 @@ Partial Public Class frmMultiLegMW_1
    ''' The maintenance dialog is modal. Its MarketWatchUpdated event reloads this window through
    ''' LoadMultiLegMW.
    ''' </summary>
-   Private Sub SplitExchangeLink(ByVal e As Object, ByVal m As EventArgs)
+   Private Sub SplitExchangeLink(ByVal sender As Object, ByVal e As EventArgs)
       Try
          Dim lfrmAddMultiLegMW As New frmMaintainArbritrageMarketWatch
          lfrmAddMultiLegMW.MarketWatchId = mMarketWatchId
@@ -288,11 +288,11 @@ Partial Public Class frmMultiLegMW_1
       End Try
    End Sub
 
-   Private Sub AccountLink(ByVal e As Object, ByVal m As EventArgs)
+   Private Sub AccountLink(ByVal sender As Object, ByVal e As EventArgs)
       gfrmMDI.OpenUserSettings(Nothing, True)
    End Sub
 
-   Private Sub SaveMarketWatch(ByVal e As Object, ByVal m As EventArgs)
+   Private Sub SaveMarketWatch(ByVal sender As Object, ByVal e As EventArgs)
       SaveMarketWatch()
       ' The flag is cleared without looking at the server's reply.
       mblnRowDataChanged = False
@@ -471,11 +471,11 @@ Partial Public Class frmMultiLegMW_1
       End Try
    End Sub
 
-   Private Sub CMBuyOrderDelegate(ByVal e As Object, ByVal m As EventArgs) Handles MarketWatchMenuBuy.Click
+   Private Sub CMBuyOrderDelegate(ByVal sender As Object, ByVal e As EventArgs) Handles MarketWatchMenuBuy.Click
       gfrmMDI.CMBuyOrder(Nothing)
    End Sub
 
-   Private Sub ShowMarketByPriceForm(ByVal e As Object, ByVal m As EventArgs)
+   Private Sub ShowMarketByPriceForm(ByVal sender As Object, ByVal e As EventArgs)
       Dim larrMWColumns() As MultiLegMW.MWColumn
       Dim lfrmTemp As frmMDI
       Try
@@ -495,7 +495,7 @@ Partial Public Class frmMultiLegMW_1
       lfrmTemp.ShowMarketByPrice(New KeyEventArgs(Keys.Escape))
    End Sub
 
-   Private Sub CMSellOrderDelegate(ByVal e As Object, ByVal m As EventArgs) Handles MarketWatchMenuSell.Click
+   Private Sub CMSellOrderDelegate(ByVal sender As Object, ByVal e As EventArgs) Handles MarketWatchMenuSell.Click
       gfrmMDI.CMSellOrder(Nothing)
    End Sub
 

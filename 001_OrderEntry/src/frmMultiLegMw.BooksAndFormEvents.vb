@@ -356,7 +356,7 @@ Partial Public Class frmMultiLegMW
 
     End Sub
 
-    Private Shared Sub SendOpenBroadcastMsgOnLogin(ByVal e As Object, ByVal m As Timers.ElapsedEventArgs)
+    Private Shared Sub SendOpenBroadcastMsgOnLogin(ByVal sender As Object, ByVal e As Timers.ElapsedEventArgs)
 
         ' The timer is stopped first so each Start results in one broadcast, however many clicks
         ' started it.
@@ -368,7 +368,7 @@ Partial Public Class frmMultiLegMW
 
     End Sub
 
-    Private Shared Sub SendOpenBroadcastMsgOnGoTo(Optional ByVal e As Object = Nothing, Optional ByVal m As Timers.ElapsedEventArgs = Nothing)
+    Private Shared Sub SendOpenBroadcastMsgOnGoTo(Optional ByVal sender As Object = Nothing, Optional ByVal e As Timers.ElapsedEventArgs = Nothing)
 
         ' Stopped first so several quick imports or GoTo adds cause one refresh of the other
         ' watches; the GoTo and import paths call it directly, with no timer made.

@@ -276,10 +276,10 @@ Partial Public Class frmMultiLegMW
     ''' <summary>
     ''' Adds the contract of the next expiry for the selected scrip
     ''' </summary>
+    ''' <param name="sender"></param>
     ''' <param name="e"></param>
-    ''' <param name="m"></param>
     ''' <remarks></remarks>
-    Private Sub ViewPrice_Click(ByVal e As Object, ByVal m As EventArgs)
+    Private Sub ViewPrice_Click(ByVal sender As Object, ByVal e As EventArgs)
         If getCurrentKeys() Is Nothing Then Return
         Try
             ' Only the first selected key is used.

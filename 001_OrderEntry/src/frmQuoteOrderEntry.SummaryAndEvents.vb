@@ -42,7 +42,7 @@ Partial Public Class frmQuoteOrderEntry
     ''' <summary>
     ''' Shows trade book and opens in a new window, if not exists.
     ''' </summary>
-    Private Sub tradeBook_Click(ByVal e As Object, ByVal m As System.EventArgs)
+    Private Sub tradeBook_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
             Dim x As frmListTrades
             If GUIMain.oMainForm.IsFormAlreadyOpen(GetType(frmListTrades), True, False, False) Then
@@ -114,7 +114,7 @@ Partial Public Class frmQuoteOrderEntry
     ''' <summary>
     ''' Shows order book and opens in a new window, if not exists.
     ''' </summary>
-    Private Sub orderBook_Click(ByVal e As Object, ByVal m As System.EventArgs)
+    Private Sub orderBook_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
             If GUIMain.oMainForm.IsFormAlreadyOpen(GetType(frmListOrders), True, False, False) Then
                 Dim lobjlistOrderObj As frmListOrders

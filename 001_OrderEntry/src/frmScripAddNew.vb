@@ -56,7 +56,7 @@ Public Class frmScripAddNew
         RefreshForm()
     End Sub
 
-    Private Sub Frm_Activated(ByVal e As Object, ByVal m As System.EventArgs) Handles MyBase.Activated
+    Private Sub Frm_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         Me.DoubleBuffered = True
     End Sub
 
@@ -81,7 +81,7 @@ Public Class frmScripAddNew
         End If
     End Sub
 
-    Private Sub Frm_Load(ByVal e As Object, ByVal m As System.EventArgs) Handles MyBase.Load
+    Private Sub Frm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Top = 77
         Me.Left = 0
         ' The height is the 22-pixel entry control plus one pixel.
@@ -216,13 +216,13 @@ Public Class frmScripAddNew
 
     Public Event ScripSearchControlVisible()
 
-    Private Sub Frm_KeyDown(ByVal e As Object, ByVal m As KeyEventArgs) Handles MyBase.KeyDown
+    Private Sub Frm_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles MyBase.KeyDown
         Try
             ' Key code 117 is F6, and the designer sets KeyPreview so the form sees it before the
             ' child controls. Plain F6 follows g_blnIsL2L3, while Shift+F6 always forces
             ' market-by-price. The Shift test in the first branch is what lets the second branch
             ' run.
-            If m.KeyCode = 117 And (m.Alt = False And m.Shift = False) Then
+            If e.KeyCode = Keys.F6 And (e.Alt = False And e.Shift = False) Then
                 If g_blnIsL2L3 Then
                     IsMarketByPrice = True
                 Else
@@ -230,7 +230,7 @@ Public Class frmScripAddNew
                 End If
 
                 activeMDIMarketWatch.ShowMarketByPrice(Nothing)
-            ElseIf m.KeyCode = 117 And m.Shift = True Then
+            ElseIf e.KeyCode = Keys.F6 And e.Shift = True Then
                 IsMarketByPrice = True
                 activeMDIMarketWatch.ShowMarketByPrice(Nothing)
             End If

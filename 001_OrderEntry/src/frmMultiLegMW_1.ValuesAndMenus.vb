@@ -35,7 +35,7 @@ Partial Public Class frmMultiLegMW_1
     Private SearchScrips As ScriptCollection
 #End Region
 
-    Private Function Paint(Optional ByVal e As Boolean = False) As Boolean
+    Private Function Paint(Optional ByVal IsFirstRow As Boolean = False) As Boolean
         Try
             Dim blnIsFirstRow As Boolean = False
             Dim intCount As Integer = 0
@@ -46,7 +46,7 @@ Partial Public Class frmMultiLegMW_1
             ' The duplicate check runs only for single-leg windows and only when a searched scrip
             ' is being added, not for placeholder rows. On a duplicate, the existing row is
             ' selected and nothing is sent.
-            If Not e AndAlso CDbl(mMwHelper.MaxLegs) = 1 Then
+            If Not IsFirstRow AndAlso CDbl(mMwHelper.MaxLegs) = 1 Then
                 If mobjSearchedScript IsNot Nothing AndAlso mMwHelper.MW_Datahash.Contains(mobjSearchedScript.Id & KEY_SEPARATOR & mobjSearchedScript.ExchangeId & KEY_SEPARATOR & mobjSearchedScript.MarketId) Then
                     MessageBox.Show(Constants.General.SCRIP_ALREADY_SELECTED1 & mobjSearchedScript.Symbol & Constants.General.SCRIP_ALREADY_SELECTED2 & gobjExchangeHelper.GetExchangeString(mobjSearchedScript.ExchangeId.ToString) & Constants.General.SCRIP_ALREADY_SELECTED3, gloginID, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Dim rowIndex As Integer = moListView.GetRowPositionOfKey(mobjSearchedScript.Token & KEY_SEPARATOR & mobjSearchedScript.ExchangeId & KEY_SEPARATOR & mobjSearchedScript.MarketId, 1)
@@ -58,7 +58,7 @@ Partial Public Class frmMultiLegMW_1
             If AppGlobals.IsAdmin OrElse mblnIsZALVITRODirectAlreadySelected Then
                 ' Admin users and windows with ZALVITRO direct already selected skip the column-list
                 ' message and build it through CreateSendString instead.
-                CreateSendString(sMsg, e)
+                CreateSendString(sMsg, IsFirstRow)
             Else
                 ALcolAttributes.Add(TokenDetails.BUY)
 
@@ -68,7 +68,7 @@ Partial Public Class frmMultiLegMW_1
                 ' values.
                 For intCount = 0 To CInt(CDbl(mMwHelper.MaxLegs) - 1)
                     ALcolAttributes.AddRange(GetMWColumnHeading(intCount))
-                    ALcolAttributeValue.AddRange(GetColumnValue(intCount, e))
+                    ALcolAttributeValue.AddRange(GetColumnValue(intCount, IsFirstRow))
                 Next intCount
                 ALcolAttributes.Add(String.Empty)
                 ALcolAttributeValue.Add(String.Empty)

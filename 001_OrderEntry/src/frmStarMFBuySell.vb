@@ -353,10 +353,10 @@ Public Class frmStarMFBuySell
         If Not mblnIsEdit Then
             ' Key values 107 and 109 are the numeric keypad plus and minus. KeyPreview is on, so
             ' these reach the form before the focused control. F1/F2 do the same.
-            If e.KeyCode = Keys.F1 Or e.KeyValue = 107 Then
+            If e.KeyCode = Keys.F1 Or e.KeyValue = Keys.Add Then
                 EnableDisableControl(True, False)
                 e.Handled = True
-            ElseIf e.KeyCode = Keys.F2 Or e.KeyValue = 109 Then
+            ElseIf e.KeyCode = Keys.F2 Or e.KeyValue = Keys.Subtract Then
                 EnableDisableControl(False, False)
                 e.Handled = True
             End If

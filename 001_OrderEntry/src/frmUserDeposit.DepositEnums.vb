@@ -82,7 +82,7 @@ Partial Public Class frmUserDeposit
         ' For these controls, Backspace skips recalculation. The cast requires e to be
         ' KeyEventArgs here.
         If specificName.StartsWith(Constants.General.TEXT) Then
-            If CType(e, KeyEventArgs).KeyValue = 8 Then
+            If CType(e, KeyEventArgs).KeyValue = Keys.Back Then
                 Exit Sub
             End If
         End If

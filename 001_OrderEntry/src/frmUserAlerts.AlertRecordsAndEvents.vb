@@ -498,7 +498,7 @@ Partial Public Class frmUserAlerts
     Private Sub _txtValues_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         ' 48 to 57 are the top-row digit keys, 96 to 105 the numeric keypad digits, and 8 is
         ' Backspace.
-        If (e.KeyValue >= 48 AndAlso e.KeyValue <= 57) OrElse e.KeyValue = 8 OrElse (e.KeyValue >= 96 AndAlso e.KeyValue <= 105) Then
+        If (e.KeyValue >= Keys.D0 AndAlso e.KeyValue <= Keys.D9) OrElse e.KeyValue = Keys.Back OrElse (e.KeyValue >= Keys.NumPad0 AndAlso e.KeyValue <= Keys.NumPad9) Then
             e.Handled = False
             e.SuppressKeyPress = False
         Else

@@ -731,8 +731,8 @@ Partial Public Class frmMDI
 
 
     Private Sub frmMDI_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
-        ' ChrW(8) is Backspace. It is swallowed here and every other character passes through.
-        If e.KeyChar = ChrW(8) Then
+        ' Backspace is swallowed here and every other character passes through.
+        If e.KeyChar = ControlChars.Back Then
             e.Handled = True
         Else
             e.Handled = False

@@ -144,7 +144,7 @@ Public Class frmRepoOrderEntry
         ' A second '.' is refused once the text holds the decimal separator.
         If e.Handled = True Then Return
         e.Handled = True
-        If Not (Not IsNumeric(e.KeyChar) AndAlso e.KeyChar <> ControlChars.Back AndAlso e.KeyChar <> "."c AndAlso e.KeyChar <> Chr(9)) OrElse e.KeyChar = "/"c Then
+        If Not (Not IsNumeric(e.KeyChar) AndAlso e.KeyChar <> ControlChars.Back AndAlso e.KeyChar <> "."c AndAlso e.KeyChar <> ControlChars.Tab) OrElse e.KeyChar = "/"c Then
             e.Handled = False
             If e.KeyChar = "."c Then
                 If InStr(CType(sender, TextBox).Text, NumberDecimalSeparator) > 0 Then

@@ -56,31 +56,31 @@ Partial Public Class frmMDI
 
         '@Setting the New Theme's BackColor for the form controls                
 
-        Me.SubMainMenu.BackColor = Color.FromArgb(CType(fromRGB, Integer), CType(toRGB, Integer), CType(subjectRGB, Integer))
-        Me.txtLTPExit.BackColor = Color.FromArgb(CType(fromRGB, Integer), CType(toRGB, Integer), CType(subjectRGB, Integer))
-        Me.txtLTP.BackColor = Color.FromArgb(CType(fromRGB, Integer), CType(toRGB, Integer), CType(subjectRGB, Integer))
-        Me.tlsMarketMovers.BackColor = Color.FromArgb(CType(gradientfromRGB, Integer), CType(gradienttoRGB, Integer), CType(gradientsubjectRGB, Integer))
-        Me.tlsWatchList.BackColor = Color.FromArgb(CType(gradientfromRGB, Integer), CType(gradienttoRGB, Integer), CType(gradientsubjectRGB, Integer))
-        Me.mntProductVersionServer.BackColor = Color.FromArgb(CType(fromRGB, Integer), CType(toRGB, Integer), CType(subjectRGB, Integer))
-        Me.ToolBarStripPannelAction.BackColor = Color.FromArgb(CType(fromRGB, Integer), CType(toRGB, Integer), CType(subjectRGB, Integer))
-        Me.ToolBarManage.BackColor = Color.FromArgb(CType(gradientfromRGB, Integer), CType(gradienttoRGB, Integer), CType(gradientsubjectRGB, Integer))
-        Me.StsStripMain.BackColor = Color.FromArgb(CType(fromRGB, Integer), CType(toRGB, Integer), CType(subjectRGB, Integer))
-        Me.dckManagerMDI.BackColor = Color.FromArgb(CType(fromRGB, Integer), CType(toRGB, Integer), CType(subjectRGB, Integer))
+        Me.SubMainMenu.BackColor = Color.FromArgb(fromRGB, toRGB, subjectRGB)
+        Me.txtLTPExit.BackColor = Color.FromArgb(fromRGB, toRGB, subjectRGB)
+        Me.txtLTP.BackColor = Color.FromArgb(fromRGB, toRGB, subjectRGB)
+        Me.tlsMarketMovers.BackColor = Color.FromArgb(gradientfromRGB, gradienttoRGB, gradientsubjectRGB)
+        Me.tlsWatchList.BackColor = Color.FromArgb(gradientfromRGB, gradienttoRGB, gradientsubjectRGB)
+        Me.mntProductVersionServer.BackColor = Color.FromArgb(fromRGB, toRGB, subjectRGB)
+        Me.ToolBarStripPannelAction.BackColor = Color.FromArgb(fromRGB, toRGB, subjectRGB)
+        Me.ToolBarManage.BackColor = Color.FromArgb(gradientfromRGB, gradienttoRGB, gradientsubjectRGB)
+        Me.StsStripMain.BackColor = Color.FromArgb(fromRGB, toRGB, subjectRGB)
+        Me.dckManagerMDI.BackColor = Color.FromArgb(fromRGB, toRGB, subjectRGB)
 
         '@Setting the New Theme's ForeColor for the form controls
 
-        Me.mntRefreshData.ForeColor = Color.FromArgb(CType(fromFontRGB, Integer), CType(toFontRGB, Integer), CType(subjectFontRGB, Integer))
-        Me.mnuMain.ForeColor = Color.FromArgb(CType(fromFontRGB, Integer), CType(toFontRGB, Integer), CType(subjectFontRGB, Integer))
-        Me.StsStripConnectionState.ForeColor = Color.FromArgb(CType(fromFontRGB, Integer), CType(toFontRGB, Integer), CType(subjectFontRGB, Integer))
-        Me.StsStripConnectionTime.ForeColor = Color.FromArgb(CType(fromFontRGB, Integer), CType(toFontRGB, Integer), CType(subjectFontRGB, Integer))
-        Me.StsStripPortfolioNetPnL.ForeColor = Color.FromArgb(CType(fromFontRGB, Integer), CType(toFontRGB, Integer), CType(subjectFontRGB, Integer))
-        Me.StsStripDateTime.ForeColor = Color.FromArgb(CType(fromFontRGB, Integer), CType(toFontRGB, Integer), CType(subjectFontRGB, Integer))
-        Me.StsStripPortfolioNetPnLPercent.ForeColor = Color.FromArgb(CType(fromFontRGB, Integer), CType(toFontRGB, Integer), CType(subjectFontRGB, Integer))
-        Me.StsStripUserName.ForeColor = Color.FromArgb(CType(fromFontRGB, Integer), CType(toFontRGB, Integer), CType(subjectFontRGB, Integer))
+        Me.mntRefreshData.ForeColor = Color.FromArgb(fromFontRGB, toFontRGB, subjectFontRGB)
+        Me.mnuMain.ForeColor = Color.FromArgb(fromFontRGB, toFontRGB, subjectFontRGB)
+        Me.StsStripConnectionState.ForeColor = Color.FromArgb(fromFontRGB, toFontRGB, subjectFontRGB)
+        Me.StsStripConnectionTime.ForeColor = Color.FromArgb(fromFontRGB, toFontRGB, subjectFontRGB)
+        Me.StsStripPortfolioNetPnL.ForeColor = Color.FromArgb(fromFontRGB, toFontRGB, subjectFontRGB)
+        Me.StsStripDateTime.ForeColor = Color.FromArgb(fromFontRGB, toFontRGB, subjectFontRGB)
+        Me.StsStripPortfolioNetPnLPercent.ForeColor = Color.FromArgb(fromFontRGB, toFontRGB, subjectFontRGB)
+        Me.StsStripUserName.ForeColor = Color.FromArgb(fromFontRGB, toFontRGB, subjectFontRGB)
 
-        Me.dckManagerMDI.InactiveTextColor = Color.FromArgb(CType(fromFontRGB, Integer), CType(toFontRGB, Integer), CType(subjectFontRGB, Integer))
-        Me.dckManagerMDI.Container.ForeColor = Color.FromArgb(CType(fromFontRGB, Integer), CType(toFontRGB, Integer), CType(subjectFontRGB, Integer))
-        Me.dckManagerMDI.InnerControl.ForeColor = Color.FromArgb(CType(fromFontRGB, Integer), CType(toFontRGB, Integer), CType(subjectFontRGB, Integer))
+        Me.dckManagerMDI.InactiveTextColor = Color.FromArgb(fromFontRGB, toFontRGB, subjectFontRGB)
+        Me.dckManagerMDI.Container.ForeColor = Color.FromArgb(fromFontRGB, toFontRGB, subjectFontRGB)
+        Me.dckManagerMDI.InnerControl.ForeColor = Color.FromArgb(fromFontRGB, toFontRGB, subjectFontRGB)
 
         If (mstrThemeName <> Constant.ThemeConst.Light__ple) Then
             mntProductVersionServer.LinkColor = Color.FromArgb(223, 230, 49)
@@ -97,9 +97,9 @@ Partial Public Class frmMDI
         ' ResumeLayout(False) applies the new colour without forcing an immediate relayout of the
         ' header.
         Me.pnlHeader.SuspendLayout()
-        Me.pnlHeader.BackColor = Color.FromArgb(CType(gradientfromRGB, Integer), CType(gradienttoRGB, Integer), CType(gradientsubjectRGB, Integer))
+        Me.pnlHeader.BackColor = Color.FromArgb(gradientfromRGB, gradienttoRGB, gradientsubjectRGB)
         Me.pnlHeader.ResumeLayout(False)
-        Me.pnlMain.BackColor = Color.FromArgb(CType(fromRGB, Integer), CType(toRGB, Integer), CType(subjectRGB, Integer))
+        Me.pnlMain.BackColor = Color.FromArgb(fromRGB, toRGB, subjectRGB)
         CommonDialog.Alert.AlertWindow.CloseAllForms()
 
         'CLOSE ALL THE FORMS which are present in the Collection as set IS_OpenInTab to False

@@ -45,7 +45,7 @@ Partial Public Class frmMDI
     Private Function FindInheritedList(ctrl As Control, ByRef controlPath As ArrayList) As Control
         Dim oObj1 As Control
         If ctrl.GetType Is GetType(InheritedList.InheritedList) Then
-            oObj1 = CType(ctrl, Control)
+            oObj1 = ctrl
         ElseIf ctrl.Controls.Count > 0 Then
             For Each c As Control In ctrl.Controls
                 Dim oObj As Control = FindInheritedList(c, controlPath)

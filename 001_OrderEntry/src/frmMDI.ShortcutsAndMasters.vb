@@ -486,7 +486,7 @@ Partial Public Class frmMDI
             lthrSqlLiteConnectionAfterMasterDownload.Name = "CheckConnectionForSqlite"
             lthrSqlLiteConnectionAfterMasterDownload.Start()
         End If
-        CType(getPBSkyImage, PictureBox).Visible = False
+        getPBSkyImage.Visible = False
         ' Resetting to 0 leaves the bar ready for the next download.
         ToolStripMastersDownloadStatus().Value = 0
     End Sub

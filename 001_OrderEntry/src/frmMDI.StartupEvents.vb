@@ -29,7 +29,7 @@ Partial Public Class frmMDI
 
     Public WriteOnly Property MasterDownloadStart() As Boolean
         Set(ByVal value As Boolean)
-            CType(pbMasterDownload, Control).Visible = value
+            pbMasterDownload.Visible = value
             Me.lblMasterDownload.Visible = value
         End Set
     End Property

@@ -236,7 +236,7 @@ Partial Public Class frmMultiLegMW
                                     ' a column without a formula.
                                     Dim strFormulaId As String = CType(dicFormula(objMWColumn.FormulaText.Trim()), String)
                                     If String.IsNullOrWhiteSpace(strFormulaId) = False Then
-                                        writer.WriteElementString(MW_COLUMN_FORMULA_FIELD_ID, CType(strFormulaId, String))
+                                        writer.WriteElementString(MW_COLUMN_FORMULA_FIELD_ID, strFormulaId)
                                     Else
                                         writer.WriteElementString(MW_COLUMN_FORMULA_FIELD_ID, CType(0, String))
                                     End If
@@ -649,7 +649,7 @@ Partial Public Class frmMultiLegMW
         GetScripsList()
 
         ' Code to add TemporaryMarketWatchObject
-        If CType(_mdctscrip_Collection, ScriptCollection) IsNot Nothing AndAlso CType(_mdctscrip_Collection, ScriptCollection).Count > 0 Then
+        If _mdctscrip_Collection IsNot Nothing AndAlso _mdctscrip_Collection.Count > 0 Then
 
             objMWSearchEventArgs = New Search.SearchEventArgs(_mdctscrip_Collection, Nothing, EMPTY_STRING)
             objTemporaryMW = New NewTemporaryMW(TemporaryMarketWatch & GetValue(Constants.General.FIELD_NAME), objMWSearchEventArgs, TSW_TEMP_MW, False, False, True)

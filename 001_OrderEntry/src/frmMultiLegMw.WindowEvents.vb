@@ -140,7 +140,7 @@ Partial Public Class frmMultiLegMW
 
             Dim lclsKeyEvent As KeyEventArgs
 
-            lclsKeyEvent = New KeyEventArgs(CType(keyData, Keys))
+            lclsKeyEvent = New KeyEventArgs(keyData)
 
             ' Ctrl+W opens the market watch list modally and skips both the key mapping and the
             ' base handling.

@@ -638,7 +638,7 @@ Public Class Strategy
 
             For Each objOrderInstance As OrderInfo In objOrderEntry
                 If objOrderInstance.BuySellIndicator = pstrBuyOrSell AndAlso pstrBuyOrSell = Constants.General.BUY Then
-                    objOrderInstance.Price = (dblLtp - (CDbl(dblPriceDifference))).ToString()
+                    objOrderInstance.Price = (dblLtp - dblPriceDifference).ToString()
                     Exit For
                 ElseIf objOrderInstance.BuySellIndicator = pstrBuyOrSell AndAlso pstrBuyOrSell = Constants.General.SELL Then
                     objOrderInstance.Price = dblLtp.ToString()

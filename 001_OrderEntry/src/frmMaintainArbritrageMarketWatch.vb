@@ -1709,7 +1709,7 @@ Public Class frmMaintainArbritrageMarketWatch
                                 UserMarketWatchCount = UserMarketWatchCount + 1
                             End If
                         Else
-                            MyMessage.Show("You have reached the limit of  " & CStr(MaxUserMarketWatch), myMessageCaption, Me.Text, CustomDialogIcons.cdiInformation)
+                            MyMessage.Show("You have reached the limit of  " & MaxUserMarketWatch, myMessageCaption, Me.Text, CustomDialogIcons.cdiInformation)
                             Return False
                         End If
                     Else ' Edit Market Watch

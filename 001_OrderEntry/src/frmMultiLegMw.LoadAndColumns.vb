@@ -315,10 +315,10 @@ Partial Public Class frmMultiLegMW : Inherits cmpForm : Implements IBaseForm
                         objForefb = CType(gObjWinClientMemoryCache.GetScript(Integer.Parse(lstrExchange), gdblAssetToken, CInt(MasterConstants.MKT_DER_OPT_TOK_INST_TYPE)), Utilities.ContractBase)
 
                     ElseIf gintInstrumentType = 5 Then
-                        objForbse = CType(gObjWinClientMemoryCache.GetScript(Integer.Parse(lstrExchange), gdblAssetToken, CInt(gintInstrumentType)), Utilities.BSEEGR)
+                        objForbse = CType(gObjWinClientMemoryCache.GetScript(Integer.Parse(lstrExchange), gdblAssetToken, gintInstrumentType), Utilities.BSEEGR)
 
                     Else
-                        objForefb = CType(gObjWinClientMemoryCache.GetScript(Integer.Parse(lstrExchange), gdblAssetToken, CInt(gintInstrumentType)), Utilities.ContractBase)
+                        objForefb = CType(gObjWinClientMemoryCache.GetScript(Integer.Parse(lstrExchange), gdblAssetToken, gintInstrumentType), Utilities.ContractBase)
                     End If
                     If Not objForefb Is Nothing Then
                         gstrInstrumentName = objForefb.InstrumentName

@@ -148,7 +148,7 @@ Partial Public Class frmOrderSlicing
         Dim objOrderInfo As OrderEntry.OrderInfo
         Dim arlOrderInfo As New ArrayList
 
-        If CInt(pintMarketId) = Constants.General.MKT_EQUITY_VALUE Then
+        If pintMarketId = Constants.General.MKT_EQUITY_VALUE Then
             objOrderInfo = New OrderEntry.CashOrderInfo
             CType(objOrderInfo, OrderEntry.CashOrderInfo).Delivery = False
             CType(objOrderInfo, OrderEntry.CashOrderInfo).SecurityInfo = m_iScript

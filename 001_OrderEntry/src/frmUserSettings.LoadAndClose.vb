@@ -443,7 +443,7 @@ Partial Class frmUserSettings
         chkEnableShortcutsInMultiLegMW.Checked = gblnEnableMultiLegMWShortcurt
         ' Enum.GetName returns Nothing for an integer that has no KeyMaaping member. The text is
         ' matched against the names added to cmpMnuSequence at the top of Load.
-        cmpMnuSequence.Text = System.Enum.GetName(GetType(Constants.General.KeyMaaping), CInt(gintKeyMappingsIntegerType))
+        cmpMnuSequence.Text = System.Enum.GetName(GetType(Constants.General.KeyMaaping), gintKeyMappingsIntegerType)
         chkMoveMW.Checked = gblnMoveOneClickToTrdTicket
 
         txtAddMWOptionStrike.Text = gstrAddmwNoOfStrikePrice

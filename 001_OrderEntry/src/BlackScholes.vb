@@ -24,12 +24,12 @@ Public Class BlackScholes
         Dim lVolMinMaxLimitDown As Double = -1.0E+40
         Dim lOptionPriceLow As Double
         Dim i As Integer
-        ' This is the model price at 100% volatility. A market price below it returns 0 here
+        ' This is the model price at the minimum volatility. A market price below it returns 0 here
         ' instead of searching lower.
-        lOptionPriceLow = CalculateOptionPrice(pCallPutFlag, pEuropeanAmericanFlag, pUnderlyingAssetPrice, pStrikePrice, pTimeToExpiry, pRiskFreeInterest, pDividendYield, lVolMax)
+        lOptionPriceLow = CalculateOptionPrice(pCallPutFlag, pEuropeanAmericanFlag, pUnderlyingAssetPrice, pStrikePrice, pTimeToExpiry, pRiskFreeInterest, pDividendYield, lVolMin)
         If lOptionPriceLow > pOptionPrice Then
             ' Passing -1 for both distributions makes CalculateGreeks derive d1 and d2 itself.
-            CalculateGreeks(pCallPutFlag, pEuropeanAmericanFlag, pUnderlyingAssetPrice, pStrikePrice, pTimeToExpiry, pRiskFreeInterest, pDividendYield, 0, -1, -1)
+            CalculateGreeks(pCallPutFlag, pEuropeanAmericanFlag, pUnderlyingAssetPrice, pStrikePrice, pTimeToExpiry, pRiskFreeInterest, pDividendYield, lVolMin, -1, -1)
             Return 0
         End If
         lOptionPriceLow = CalculateOptionPrice(pCallPutFlag, pEuropeanAmericanFlag, pUnderlyingAssetPrice, pStrikePrice, pTimeToExpiry, pRiskFreeInterest, pDividendYield, lVolMax)
@@ -48,7 +48,7 @@ Public Class BlackScholes
         For i = 0 To pintMaxIterations
             lVolTarget = (lVolMin + lVolMax) * 0.5
 
-            lOptionPriceLow = CalculateOptionPrice(pCallPutFlag, pEuropeanAmericanFlag, pUnderlyingAssetPrice, pStrikePrice, pTimeToExpiry, pRiskFreeInterest, pDividendYield, lVolMax)
+            lOptionPriceLow = CalculateOptionPrice(pCallPutFlag, pEuropeanAmericanFlag, pUnderlyingAssetPrice, pStrikePrice, pTimeToExpiry, pRiskFreeInterest, pDividendYield, lVolTarget)
             Dim lObjectiveTarget As Double = lOptionPriceLow - pOptionPrice
 
             ' Comparing if we found proper volitility
@@ -259,13 +259,13 @@ Public Class BlackScholes
             pDistribution2 = DifferenceOfSpot(pDistribution1, pVolatality, pTimeToExpiry)
         End If
         ' Effect of gamma on price per d(price)% move in spot 
-        _Gamma = (Formula.StandardNormalProbabilityDensity(pDistribution1)) / (pUnderlyingAssetPrice * (pVolatality / 100) * Math.Sqrt(pTimeToExpiry / 365))
+        _Gamma = (Formula.StandardNormalProbabilityDensity(pDistribution1)) * Math.Exp(-(pDividendYield / 100) * (pTimeToExpiry / 365)) / (pUnderlyingAssetPrice * (pVolatality / 100) * Math.Sqrt(pTimeToExpiry / 365))
         ' Effect of Time decay on option price
         Dim lThetaPartA As Double = -1 * pUnderlyingAssetPrice * Formula.StandardNormalProbabilityDensity(pDistribution1) * (pVolatality / 100) * Math.Exp(-(pDividendYield / 100) * (pTimeToExpiry / 365)) / (2 * Math.Sqrt(pTimeToExpiry / 365))
         Dim lThetaPartB As Double
         If pCallPutFlag.Equals("CALL_FLAG") Then
             ' Effect of delta for call on price per $1 increase in spot
-            _Delta = od.StandardNormalCumulativeDistribution(pDistribution1)
+            _Delta = od.StandardNormalCumulativeDistribution(pDistribution1) * Math.Exp(-(pDividendYield / 100) * (pTimeToExpiry / 365))
             lThetaPartB = (pDividendYield / 100) * pUnderlyingAssetPrice * od.StandardNormalCumulativeDistribution(pDistribution1) * Math.Exp(-(pDividendYield / 100) * (pTimeToExpiry / 365)) - (pRiskFreeInterest / 100) * pStrikePrice * Math.Exp(-(pRiskFreeInterest / 100) * (pTimeToExpiry / 365)) * od.StandardNormalCumulativeDistribution(pDistribution2)
             ' Example: part A = -100·0.3332·0.2/2 ≈ -3.332 and part B = -0.1·90.48·0.6554 ≈
             ' -5.930, so -9.262 per year becomes about -0.0254 per day after the division below.
@@ -274,15 +274,15 @@ Public Class BlackScholes
             _Rho = pStrikePrice * (pTimeToExpiry / 365) * Math.Exp(pTimeToExpiry / 365) * od.StandardNormalCumulativeDistribution(-pDistribution2)
             ' This assignment is the value kept. Example: 100·1·0.9048·0.6554 ≈ 59.30 per 1.00 of
             ' rate, about 0.59 per percentage point.
-            _Rho = pStrikePrice * (pTimeToExpiry / 365) * Math.Exp(-1 * (pRiskFreeInterest / 100) * (pTimeToExpiry / 365)) * od.StandardNormalCumulativeDistribution(pDistribution2) * Math.Exp(-1 * (pDividendYield / 100) * (pTimeToExpiry / 365))
+            _Rho = pStrikePrice * (pTimeToExpiry / 365) * Math.Exp(-1 * (pRiskFreeInterest / 100) * (pTimeToExpiry / 365)) * od.StandardNormalCumulativeDistribution(pDistribution2)
         Else
             ' Effect of delta for put on price per $1 increase in spot
-            _Delta = -1 * od.StandardNormalCumulativeDistribution(-pDistribution1)
-            lThetaPartB = -(pDividendYield / 100) * pUnderlyingAssetPrice * od.StandardNormalCumulativeDistribution(pDistribution1) * Math.Exp(-(pDividendYield / 100) * (pTimeToExpiry / 365)) + (pRiskFreeInterest / 100) * pStrikePrice * Math.Exp(-(pRiskFreeInterest / 100) * (pTimeToExpiry / 365)) * od.StandardNormalCumulativeDistribution(-pDistribution2)
+            _Delta = -1 * od.StandardNormalCumulativeDistribution(-pDistribution1) * Math.Exp(-(pDividendYield / 100) * (pTimeToExpiry / 365))
+            lThetaPartB = -(pDividendYield / 100) * pUnderlyingAssetPrice * od.StandardNormalCumulativeDistribution(-pDistribution1) * Math.Exp(-(pDividendYield / 100) * (pTimeToExpiry / 365)) + (pRiskFreeInterest / 100) * pStrikePrice * Math.Exp(-(pRiskFreeInterest / 100) * (pTimeToExpiry / 365)) * od.StandardNormalCumulativeDistribution(-pDistribution2)
             _Theta = lThetaPartA + lThetaPartB
             ' Effect of rho for put on price per incremental 1% (0.01) increase in interest rate 
             _Rho = -1 * pStrikePrice * (pTimeToExpiry / 365) * Math.Exp(pTimeToExpiry / 365) * od.StandardNormalCumulativeDistribution(-pDistribution2)
-            _Rho = -1 * pStrikePrice * (pTimeToExpiry / 365) * Math.Exp(-1 * (pRiskFreeInterest / 100) * (pTimeToExpiry / 365)) * od.StandardNormalCumulativeDistribution(-pDistribution2) * Math.Exp(-1 * (pDividendYield / 100) * (pTimeToExpiry / 365))
+            _Rho = -1 * pStrikePrice * (pTimeToExpiry / 365) * Math.Exp(-1 * (pRiskFreeInterest / 100) * (pTimeToExpiry / 365)) * od.StandardNormalCumulativeDistribution(-pDistribution2)
         End If
         _Theta /= 365 ' theta is measeured here as decay per day, other methods for decay per year
         ' Effect of vega on price per 1% (0.01) incremental increase in volatility (uniformly across all strikes)

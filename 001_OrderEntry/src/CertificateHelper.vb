@@ -8,6 +8,7 @@ Public Class CertificateHelper
     ''' array yields an empty string.
     ''' </summary>
     Public Shared Function GetBytesString(ByVal pBytes() As Byte) As String
+        If pBytes Is Nothing Then Return String.Empty
         Logger.WriteLog(pBytes.Length)
         Dim strBytes As New System.Text.StringBuilder(pBytes.Length)
         If pBytes IsNot Nothing AndAlso pBytes.Length > 0 Then

@@ -179,8 +179,8 @@ Namespace Charon
             objChart.ChartAreas(strAreaName).Area3DStyle.Inclination = gintNotConvergingBarChartInclination
             objChart.ChartAreas(strAreaName).Area3DStyle.IsClustered = gblnNotConvergingBarChartIsClustered
             objChart.ChartAreas(strAreaName).Area3DStyle.IsRightAngleAxes = gblnNotConvergingBarChartIsRightAngleAxes
-            objChart.ChartAreas(strAreaName).Area3DStyle.Perspective = gintNotConvergingBarChartRotation
-            objChart.ChartAreas(strAreaName).Area3DStyle.Rotation = gintNotConvergingBarChartPerspective
+            objChart.ChartAreas(strAreaName).Area3DStyle.Perspective = gintNotConvergingBarChartPerspective
+            objChart.ChartAreas(strAreaName).Area3DStyle.Rotation = gintNotConvergingBarChartRotation
             objChart.ChartAreas(strAreaName).Area3DStyle.WallWidth = gintNotConvergingBarChartWallWidth
 
 
@@ -224,8 +224,8 @@ Namespace Charon
             objNewChartAreaLogging.Area3DStyle.Inclination = gintNotConvergingBarChartInclination
             objNewChartAreaLogging.Area3DStyle.IsClustered = gblnNotConvergingBarChartIsClustered
             objNewChartAreaLogging.Area3DStyle.IsRightAngleAxes = gblnNotConvergingBarChartIsRightAngleAxes
-            objNewChartAreaLogging.Area3DStyle.Perspective = gintNotConvergingBarChartRotation
-            objNewChartAreaLogging.Area3DStyle.Rotation = gintNotConvergingBarChartPerspective
+            objNewChartAreaLogging.Area3DStyle.Perspective = gintNotConvergingBarChartPerspective
+            objNewChartAreaLogging.Area3DStyle.Rotation = gintNotConvergingBarChartRotation
             objNewChartAreaLogging.Area3DStyle.WallWidth = gintNotConvergingBarChartWallWidth
 
             objNewChartAreaLogging.AxisX.LabelStyle.Font = New System.Drawing.Font(FONT_NAME_TAHOMA, 8.25F, FontStyle.Bold)
@@ -273,8 +273,8 @@ Namespace Charon
             objNewChartAreaVisual.Area3DStyle.Inclination = gintNotConvergingBarChartInclination
             objNewChartAreaVisual.Area3DStyle.IsClustered = gblnNotConvergingBarChartIsClustered
             objNewChartAreaVisual.Area3DStyle.IsRightAngleAxes = gblnNotConvergingBarChartIsRightAngleAxes
-            objNewChartAreaVisual.Area3DStyle.Perspective = gintNotConvergingBarChartRotation
-            objNewChartAreaVisual.Area3DStyle.Rotation = gintNotConvergingBarChartPerspective
+            objNewChartAreaVisual.Area3DStyle.Perspective = gintNotConvergingBarChartPerspective
+            objNewChartAreaVisual.Area3DStyle.Rotation = gintNotConvergingBarChartRotation
 
             'Added the logging data in visual area
             Dim objNewSeries As DataVisualization.Charting.Series = objChart.Series.Add(objSeries.Name & SERIES_VALUE)
@@ -370,8 +370,8 @@ Namespace Charon
                 End If
 
                 arrParameterNames.Add(ParamConnection.LoginKeyName)
-                arrParameterNames.Add(ParamConnection.LoginKeyValue)
-                arrParameterValues.Add(ParamConnection.ThickClientParameter)
+                arrParameterValues.Add(ParamConnection.LoginKeyValue)
+                arrParameterNames.Add(ParamConnection.ThickClientParameter)
                 arrParameterValues.Add(ParamConnection.ThickClientValue)
                 '' Daily-7908 - Creation of separate market watch for arbitrage
                 _ResponseStr = SendPostRequest(Constants.MarketwatchConstants.URL_LIST_ARBITRAGE_MARKET_WATCH, DirectCast(arrParameterNames.ToArray(GetType(String)), String()), DirectCast(arrParameterValues.ToArray(GetType(String)), String()), False, Nothing, False, EMPTY)
@@ -426,9 +426,12 @@ Namespace Charon
                         Dim _HedgeScripSymbol As String = String.Empty
                         Dim _HedgeKeyValue As String = String.Empty
                         ' Field 4 of each scrip record is used as a ZALVITRO equity token. If GetScript
-                        ' returns Nothing, reading ISIN on the next line throws, and the Catch
-                        ' abandons this scrip and every scrip after it.
+                        ' returns Nothing, this scrip is passed over and the next record is read.
                         Dim objsecurity As Utilities.SecurityBase = gobjBroadcastMemoryManipulator.GetScript(CInt(Constants.General.EX_ZALVITRO_VALUE), CLng(_RecordArray(4)), CInt(Constants.General.MKT_EQUITY_VALUE))
+                        If objsecurity Is Nothing Then
+                            _NumberOfRecords += 1
+                            Continue For
+                        End If
                         'to get NSE Security ISIN code to derive the tokenISIN Code
                         Dim objsecurityISinNse As Utilities.SecurityBase = gobjBroadcastMemoryManipulator.GetSecurityWithISIN_No(Constants.General.EX_NSE_VALUE, objsecurity.ISIN, String.Empty, False, String.Empty)
                         ' The hedge symbol joins fields 4, 2 and 3 with _Delimiter. It is the key

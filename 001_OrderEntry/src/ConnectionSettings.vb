@@ -84,8 +84,11 @@ Partial Public Class ConnectionSettings
         Try
             ' Only digits reach these three time fields. Port fields are not filtered here and are
             ' checked in ValidateForm.
+            RemoveHandler txtHTTPTimeOut.KeyPress, AddressOf Utilities.UtilityKeyEvents.TextBox_Numeric_KeyPress
             AddHandler txtHTTPTimeOut.KeyPress, AddressOf Utilities.UtilityKeyEvents.TextBox_Numeric_KeyPress
+            RemoveHandler txtLockDownTime.KeyPress, AddressOf Utilities.UtilityKeyEvents.TextBox_Numeric_KeyPress
             AddHandler txtLockDownTime.KeyPress, AddressOf Utilities.UtilityKeyEvents.TextBox_Numeric_KeyPress
+            RemoveHandler txtLogOutTime.KeyPress, AddressOf Utilities.UtilityKeyEvents.TextBox_Numeric_KeyPress
             AddHandler txtLogOutTime.KeyPress, AddressOf Utilities.UtilityKeyEvents.TextBox_Numeric_KeyPress
 
             'Set the choices for Compression Type
@@ -168,7 +171,7 @@ Partial Public Class ConnectionSettings
         ' but leaving or entering Local LAN does, because checking another option unchecks it.
         If optLocalLAN.Checked OrElse optDialUp.Checked Then
             grpForLocalLAN.Enabled = True
-            optUDP.Visible = False
+            optUDP.Visible = optLocalLAN.Checked
         Else
             grpForLocalLAN.Enabled = False
             optUDP.Visible = True
@@ -203,9 +206,9 @@ Partial Public Class ConnectionSettings
     ''' <param name="sender">Event source</param>
     ''' <param name="e">Event Arguments</param>
     Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCancel.Click
-        ' Called without an argument, so only the compression choices are reset. The saved user
-        ' settings are not read again, and the fields keep their current text.
-        InitializeConnectionParametes()
+        ' The fields are cleared and the saved settings of the current user are read again.
+        ClearUIControls()
+        InitializeConnectionParametes(True)
         EnableControls(False)
     End Sub
 
@@ -444,7 +447,7 @@ Partial Public Class ConnectionSettings
                 If strtype = strUDP Then
                     optUDP.Checked = True
                 Else
-                    optMulticast.Checked = False
+                    optMulticast.Checked = (strtype = strMULTICAST)
                 End If
             End If
 
@@ -575,7 +578,7 @@ Partial Public Class ConnectionSettings
             moConnectionSettingsforGuestUser.SetIP2(txtReceiveIP1.Text)
             If optUDP.Checked Then
                 moConnectionSettingsforGuestUser.SetMulType(strUDP)
-            Else
+            ElseIf optMulticast.Checked Then
                 moConnectionSettingsforGuestUser.SetMulType(strMULTICAST)
             End If
         End If
@@ -750,8 +753,8 @@ Partial Public Class ConnectionSettings
                 End If
             Else
                 pstrData = pstrData.Trim
-                If IsNumeric(pstrData) Then
-                    Dim lngData As Long = Convert.ToInt64(pstrData)
+                Dim lngData As Long
+                If IsNumeric(pstrData) AndAlso Long.TryParse(pstrData, lngData) Then
                     If lngData < plngMinValue Then
                         If pstrError IsNot Nothing Then
                             pstrError = pstrFieldname & pstrTEXTBOX_DATA_BELOW_MINIMUM & plngMinValue
@@ -841,7 +844,8 @@ Partial Public Class ConnectionSettings
         fileGenerator.StartInfo.RedirectStandardOutput = True
         fileGenerator.StartInfo.RedirectStandardError = True
         fileGenerator.StartInfo.Arguments = PARSEPARAMETER
-        AddHandler fileGenerator.OutputDataReceived, AddressOf fileGenerator_OutputDataReceived
+        fileGenerator.EnableRaisingEvents = True
+        AddHandler fileGenerator.Exited, AddressOf fileGenerator_Exited
         fileGenerator.Start()
         fileGenerator.BeginOutputReadLine()
         ' The error stream is read even though no handler is attached, so the child does not stall
@@ -849,14 +853,23 @@ Partial Public Class ConnectionSettings
         fileGenerator.BeginErrorReadLine()
     End Sub
 
+    ''' <summary>
+    ''' Waits for the generator output to end, acts on its exit code and releases the process.
+    ''' </summary>
+    Private Sub fileGenerator_Exited(ByVal sender As Object, ByVal e As EventArgs)
+        Dim thisProcess As Process = CType(sender, Process)
+        thisProcess.WaitForExit()
+        fileGenerator_OutputDataReceived(thisProcess, Nothing)
+        thisProcess.Dispose()
+    End Sub
+
     Private Sub fileGenerator_OutputDataReceived(sender As Object, e As DataReceivedEventArgs)
         ' This handler runs off the UI thread. The switch is process-wide and turns off the
         ' cross-thread check for every control from here on.
         System.Windows.Forms.Control.CheckForIllegalCrossThreadCalls = False
         Try
-            ' ExitCode raises InvalidOperationException until the process has exited. Lines that
-            ' arrive earlier fall into the empty InvalidOperationException handler and are
-            ' ignored, so only lines received after exit act on the result.
+            ' This is called once the process has exited and its output has ended, so ExitCode
+            ' can be read.
             If CType(sender, Process).ExitCode = ExitCodeBow.FileGenerated Then
                 ' Dim (3) makes four elements, but only element 0 is filled. The rest stay Nothing
                 ' when passed to FetchStocksData.
@@ -911,6 +924,7 @@ Partial Public Class ConnectionSettings
 
             'show the form
             frmMulticastSettings.ShowDialog()
+            frmMulticastSettings.Dispose()
         Catch objException As Exception
             Logger.WriteLog(HDR_MULTICAST_SETTINGS_ON_CONNECTIONSETTING_TAB)
         End Try

@@ -374,9 +374,9 @@ Partial Public Class frmSetConnection
             Else
                 strNumericString = strNumericString.Trim()
 
-                If IsNumeric(strNumericString) Then
+                Dim longValue As Long
+                If IsNumeric(strNumericString) AndAlso Long.TryParse(strNumericString, longValue) Then
 
-                    Dim longValue As Long = Convert.ToInt64(strNumericString)
 
                     If longValue < minValue Then
                         If errMsg IsNot Nothing Then

@@ -88,9 +88,9 @@ Public Class CoxRubinstien
                         LowVolatalityOptionsPrice = HighVolatalityOptionsPrice
 
                         If (tmpVolatalityHigh = HighVolatality) Then
-                            tmpVolatalityHigh = HighVolatality
                             ' Example: High 0.5 becomes 0.25, and only High is repriced next pass.
                             HighVolatality = HighVolatality / 2
+                            tmpVolatalityHigh = HighVolatality
 
                         Else
                             HighVolatality = tmpVolatalityHigh
@@ -153,8 +153,8 @@ Public Class CoxRubinstien
                         HighVolatalityOptionsPrice = LowVolatalityOptionsPrice
 
                         If (tmpVolatalityLow = LowVolatality) Then
-                            tmpVolatalityLow = LowVolatality
                             LowVolatality = LowVolatality * 2
+                            tmpVolatalityLow = LowVolatality
                         Else
                             LowVolatality = tmpVolatalityLow
                         End If

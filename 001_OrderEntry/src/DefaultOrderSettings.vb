@@ -149,6 +149,7 @@ Public Class DefaultOrderSettings
 
             End If
         Catch ex As Exception
+            Infrastructure.Logger.WriteLog("Error in saving DefaultOrderSettings: " & ex.Message)
         Finally
             If pobjCommand IsNot Nothing Then pobjCommand.Dispose()
         End Try
@@ -157,8 +158,8 @@ Public Class DefaultOrderSettings
     Private Shared Sub updateOrderSettingsInDB(ByRef pobjconn As SqlConnection, ByVal pobjScript As Utilities.IScript, ByVal pstrDQ As String, ByVal pstrQTY As String, ByVal pstrPrice As String, ByVal pstrProtPer As String)
 
         Dim pobjCommand As SqlClient.SqlCommand = Nothing
+        Dim lstrToken As String = Nothing
         Try
-            Dim lstrToken As String
             Dim lstrSql As StringBuilder = New StringBuilder()
             If (pobjScript.MarketId = MKT_EQUITY_VALUE) Then
 
@@ -193,7 +194,17 @@ Public Class DefaultOrderSettings
             End With
             pobjCommand.ExecuteNonQuery()
         Catch ex As Exception
-
+            Infrastructure.Logger.WriteLog("Error in updating DefaultOrderSettings: " & ex.Message)
+            ' Reload the stored values for this token into the cache; the new values stay only if
+            ' the stored row cannot be read.
+            If lstrToken IsNot Nothing AndAlso mobjScripWiseOrdSett IsNot Nothing AndAlso mobjScripWiseOrdSett.ContainsKey(lstrToken) Then
+                Dim lobjCurSett As Object = mobjScripWiseOrdSett(lstrToken)
+                mobjScripWiseOrdSett.Remove(lstrToken)
+                readScripWiseOrdSetttings(pobjconn, UserId)
+                If mobjScripWiseOrdSett.ContainsKey(lstrToken) = False Then
+                    mobjScripWiseOrdSett.Add(lstrToken, lobjCurSett)
+                End If
+            End If
         Finally
             If pobjCommand IsNot Nothing Then pobjCommand.Dispose()
         End Try
@@ -217,6 +228,7 @@ Public Class DefaultOrderSettings
             End If
 
         Catch ex As Exception
+            Infrastructure.Logger.WriteLog("Error in deleting DefaultOrderSettings: " & ex.Message)
 
         Finally
             If pobjCommand IsNot Nothing Then pobjCommand.Dispose()

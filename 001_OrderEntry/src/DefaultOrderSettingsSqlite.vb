@@ -63,7 +63,7 @@ Public Class DefaultOrderSettingsSqlite
     ''' <summary>
     ''' Insert or update is decided only from mobjScripWiseOrdSett, never from the table, so
     ''' readScripWiseOrdSetttings must have filled the cache first; otherwise a token already stored
-    ''' gets a second row. Errors are swallowed, and the cache entry is added only after the insert
+    ''' gets a second row. Errors are logged, and the cache entry is added only after the insert
     ''' ran without throwing.
     ''' </summary>
     Public Shared Sub saveOrderSettings(ByRef pobjConnection As SQLiteConnection, ByVal pobjScript As IScript, pstrDQ As String, pstrQTY As String, pstrPrice As String, pstrProtPer As String)
@@ -119,6 +119,7 @@ Public Class DefaultOrderSettingsSqlite
                 If mobjScripWiseOrdSett.ContainsKey(strToken) = False Then mobjScripWiseOrdSett.Add(strToken, strReadToStruct)
             End If
         Catch ex As Exception
+            Logger.WriteLog("Error inserting order settings : " & ex.Message)
         Finally
             If lobjSqlCommand IsNot Nothing Then lobjSqlCommand.Dispose()
         End Try
@@ -130,8 +131,8 @@ Public Class DefaultOrderSettingsSqlite
     ''' </summary>
     Private Shared Sub updateExistingRecord(ByRef pobjSQLConnection As SQLiteConnection, ByVal pobjScript As IScript, pstrDQ As String, pstrQTY As String, pstrPrice As String, pstrProtPer As String)
         Dim lobjSqlCommand As SQLiteCommand = Nothing
+        Dim strToken As String = Nothing
         Try
-            Dim strToken As String
             Dim lobjStrBuilder As New StringBuilder
             If pobjScript.MarketId = Constants.General.MKT_EQUITY_VALUE Then
                 Dim lobjscript As SecurityBase = pobjScript
@@ -153,6 +154,14 @@ Public Class DefaultOrderSettingsSqlite
             lobjSqlCommand.ExecuteNonQuery()
         Catch ex As Exception
             Logger.WriteLog("Error inserting order settings : " & ex.Message)
+            ' The stored values of this token are read back into the cache; the new ones stay
+            ' only if the stored row cannot be read.
+            If strToken IsNot Nothing AndAlso mobjScripWiseOrdSett IsNot Nothing AndAlso mobjScripWiseOrdSett.ContainsKey(strToken) Then
+                Dim lobjCurSett As Object = mobjScripWiseOrdSett(strToken)
+                mobjScripWiseOrdSett.Remove(strToken)
+                readScripWiseOrdSetttings(pobjSQLConnection, UserInfo.UserId)
+                If mobjScripWiseOrdSett.ContainsKey(strToken) = False Then mobjScripWiseOrdSett.Add(strToken, lobjCurSett)
+            End If
         Finally
             If lobjSqlCommand IsNot Nothing Then lobjSqlCommand.Dispose()
         End Try
@@ -178,6 +187,7 @@ Public Class DefaultOrderSettingsSqlite
             End If
 
         Catch ex As Exception
+            Logger.WriteLog("Error deleting order settings : " & ex.Message)
         Finally
             If lobjCommand IsNot Nothing Then lobjCommand.Dispose()
         End Try
@@ -223,9 +233,10 @@ Public Class DefaultOrderSettingsSqlite
     ''' </summary>
     Public Shared Sub readScripWiseOrdSetttings(ByRef pobjConnection As SQLiteConnection, ByVal plngUserIdForConnection As Long)
         Dim lobjDataReader As SQLiteDataReader = Nothing
+        Dim lobjCommand As SQLiteCommand = Nothing
         Try
             OpenTable(pobjConnection, UserInfo.UserId)
-            Dim lobjCommand As SQLiteCommand = pobjConnection.CreateCommand()
+            lobjCommand = pobjConnection.CreateCommand()
             lobjCommand.CommandText = SQLITE.SELECT_ALL_FIELD_QUERY & DATABASE_ORDER_SETTINGS
             lobjDataReader = lobjCommand.ExecuteReader()
             While lobjDataReader.Read
@@ -243,6 +254,7 @@ Public Class DefaultOrderSettingsSqlite
         Catch ex As Exception
         Finally
             If lobjDataReader IsNot Nothing Then lobjDataReader.Close()
+            If lobjCommand IsNot Nothing Then lobjCommand.Dispose()
         End Try
     End Sub
 

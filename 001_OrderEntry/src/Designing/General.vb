@@ -15,25 +15,25 @@ Namespace Designing
         Public Function GetProductTypes(ByRef lstProductType As System.Windows.Forms.ListBox) As String
             Dim strCombine As String = fn.퀈()
             Dim spId As String = fn.퀈()
-            ' Walks every item in the list, not only the selected ones. Text is compared
+            ' Walks only the selected items in the list. Text is compared
             ' case-insensitively, and each item adds its mapped value to the result.
-            For i As Integer = 0 To lstProductType.Items.Count - 1
-                If lstProductType.GetItemText(lstProductType.Items(i)).ToUpper = Constants.General.ORDER_TYPE_INTRADAY.ToUpper Then
+            For i As Integer = 0 To lstProductType.SelectedItems.Count - 1
+                If lstProductType.GetItemText(lstProductType.SelectedItems(i)).ToUpper = Constants.General.ORDER_TYPE_INTRADAY.ToUpper Then
                     spId = Constants.General.ORDER_TYPE_INTRADAY_VALUE
                 End If
-                If lstProductType.GetItemText(lstProductType.Items(i)).ToUpper = Constants.General.ORDER_TYPE_DELIVERY.ToUpper Then
+                If lstProductType.GetItemText(lstProductType.SelectedItems(i)).ToUpper = Constants.General.ORDER_TYPE_DELIVERY.ToUpper Then
                     spId = Constants.General.ORDER_TYPE_DELIVERY_VALUE
                 End If
 
-                If lstProductType.GetItemText(lstProductType.Items(i)).ToUpper = Constants.General.PRODUCT_TYPE_MTF.ToUpper Then
+                If lstProductType.GetItemText(lstProductType.SelectedItems(i)).ToUpper = Constants.General.PRODUCT_TYPE_MTF.ToUpper Then
                     spId = Constants.General.PRODUCT_TYPE_MTF_VALUE
                 End If
-                If lstProductType.GetItemText(lstProductType.Items(i)).ToUpper = Constants.General.PRODUCT_TYPE_PTST.ToUpper Then
+                If lstProductType.GetItemText(lstProductType.SelectedItems(i)).ToUpper = Constants.General.PRODUCT_TYPE_PTST.ToUpper Then
                     spId = Constants.General.PRODUCT_TYPE_PTST_VALUE
                 End If
                 ' The separator goes between values but not after the last one. For example, two
                 ' items give value, separator, value.
-                If i = lstProductType.Items.Count - 1 Then
+                If i = lstProductType.SelectedItems.Count - 1 Then
                     strCombine = strCombine & spId
                 Else
                     strCombine = strCombine & spId & fn.퀘큱()

@@ -57,6 +57,7 @@ Public Class ExchangeTime
         ' Check if time for Exchange is available. If present, consider only the latest time.
         If mhtExchangeStartTime.ContainsKey(pExchange) = False Then
             mhtExchangeStartTime.Add(pExchange, pStartTime) ' Add the exchange information to Dictionary Hashtable
+            lblTime.Tag = pStartTime
         Else
             ' Only a later time replaces the stored one and resets the clock: with 09:15:00
             ' stored, 09:15:05 moves the clock forward and 09:14:59 is ignored.

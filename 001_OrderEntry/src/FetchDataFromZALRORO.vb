@@ -139,7 +139,7 @@ Public Class FetchDataFromZALRORO
             Dim plstrData As String
             ' Locking the ScreenSQL serialises ProcessHeaderData and the FullData read across all
             ' fetches that share that instance, so one fetch cannot read another's result.
-            SyncLock _objScreen
+            SyncLock If(CObj(_objScreen), Me)
                 If _objScreen IsNot Nothing Then
                     _objScreen.ProcessHeaderData(_strWhereClause, _objRecordHelper)
                     plstrData = _objScreen.FullData

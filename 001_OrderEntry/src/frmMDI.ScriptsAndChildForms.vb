@@ -494,7 +494,7 @@ Partial Public Class frmMDI
                         Call EditOrder(objRecs)
                         Me.Cursor = Windows.Forms.Cursors.Default
                     Catch ex As Exception
-                        Logger.WriteLog(NETEXCEPPTION_ERRORTRAP & "Error Editing Data. Details as follows:")
+                        Logger.WriteLog(NETEXCEPPTION_ERRORTRAP & "Error Editing Data. Details as follows:" & vbCrLf & ex.Message & vbCrLf & ex.StackTrace)
                     End Try
                 End If
             End If

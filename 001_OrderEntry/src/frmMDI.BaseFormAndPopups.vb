@@ -70,7 +70,9 @@ Partial Public Class frmMDI
             ElseIf pintMarketId = Constants.General.MKT_DERIVATIVE_VALUE OrElse pintMarketId = Constants.General.MKT_COMMODITIES_VALUE Then
                 pstrKeysTEM = FC & Constants.Delimiter.SCRIPCODEDELIMSTR & g_objCache.GetExchangeId(EX_NFO_MCX) & Constants.Delimiter.SCRIPCODEDELIMSTR & pintMarketId
             End If
-            arrScrips = pstrKeysTEM.Split("~"c)
+            If pstrKeysTEM IsNot Nothing Then
+                arrScrips = pstrKeysTEM.Split("~"c)
+            End If
         End If
 
 
@@ -138,6 +140,8 @@ Partial Public Class frmMDI
                                 objCont = CType(g_insScripContainerBoard.ScriptDetails.GetScript(Integer.Parse(strExchangeS), strToken, Integer.Parse(strMarketId)), Utilities.ContractBase)
                                 objOrderInfo = New OrderEntry.DerivativesOrderInfo
                                 CType(objOrderInfo, OrderEntry.DerivativesOrderInfo).ContractInfo = objCont
+                            Else
+                                Continue For
                             End If
                             objOrderInfo.Exchange = strExchangeS
                             objOrderInfo.Market = strMarketId

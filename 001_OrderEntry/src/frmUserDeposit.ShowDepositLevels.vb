@@ -112,6 +112,7 @@ Partial Public Class frmUserDeposit
             chkDeposit(i).Name = fn.DepositCheckName() & i
             chkDeposit(i).TabIndex = i + 10
             chkDeposit(i).Visible = True
+            RemoveHandler CType(chkDeposit(i), CheckBox).CheckedChanged, AddressOf RowValue_Changed
             AddHandler CType(chkDeposit(i), CheckBox).CheckedChanged, AddressOf RowValue_Changed
 
             If txtDepositLimit(i) Is Nothing Then
@@ -149,6 +150,7 @@ Partial Public Class frmUserDeposit
             chkDepositLimit(i).Name = fn.DepositLimitCheckName() & i
             chkDepositLimit(i).TabIndex = i + 10
             chkDepositLimit(i).Visible = True
+            RemoveHandler CType(chkDepositLimit(i), CheckBox).CheckedChanged, AddressOf RowValue_Changed
             AddHandler CType(chkDepositLimit(i), CheckBox).CheckedChanged, AddressOf RowValue_Changed
 
             If txtExposure(i) Is Nothing Then
@@ -182,6 +184,7 @@ Partial Public Class frmUserDeposit
             chkExposure(i).Name = fn.ExposureCheckName() & i
             chkExposure(i).TabIndex = i + 10
             chkExposure(i).Visible = True
+            RemoveHandler CType(chkExposure(i), CheckBox).CheckedChanged, AddressOf RowValue_Changed
             AddHandler CType(chkExposure(i), CheckBox).CheckedChanged, AddressOf RowValue_Changed
 
             If txtTurnover(i) Is Nothing Then
@@ -255,6 +258,7 @@ Partial Public Class frmUserDeposit
             chkOptionA(i).Name = fn.OptionACheckName() & i
             chkOptionA(i).TabIndex = i + 10
             chkOptionA(i).Visible = True
+            RemoveHandler CType(chkOptionA(i), CheckBox).CheckedChanged, AddressOf RowValue_Changed
             AddHandler CType(chkOptionA(i), CheckBox).CheckedChanged, AddressOf RowValue_Changed
 
             If chkOptionB(i) Is Nothing Then
@@ -270,6 +274,7 @@ Partial Public Class frmUserDeposit
             chkOptionB(i).Name = fn.OptionBCheckName() & i
             chkOptionB(i).TabIndex = i + 10
             chkOptionB(i).Visible = True
+            RemoveHandler CType(chkOptionB(i), CheckBox).CheckedChanged, AddressOf RowValue_Changed
             AddHandler CType(chkOptionB(i), CheckBox).CheckedChanged, AddressOf RowValue_Changed
 
             If chkOptionC(i) Is Nothing Then
@@ -285,6 +290,7 @@ Partial Public Class frmUserDeposit
             chkOptionC(i).Name = fn.OptionCCheckName() & i
             chkOptionC(i).TabIndex = i + 10
             chkOptionC(i).Visible = True
+            RemoveHandler CType(chkOptionC(i), CheckBox).CheckedChanged, AddressOf RowValue_Changed
             AddHandler CType(chkOptionC(i), CheckBox).CheckedChanged, AddressOf RowValue_Changed
 
             If txtPercent(i) Is Nothing Then

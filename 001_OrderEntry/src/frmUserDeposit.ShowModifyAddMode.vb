@@ -52,7 +52,7 @@ Partial Public Class frmUserDeposit
         bGettingIndependentDepositCaptureMsg = True
 
         'Clear the controls
-        If arrLblMessage IsNot Nothing AndAlso arrLblMessage.Length > 1 Then
+        If arrLblMessage IsNot Nothing AndAlso arrLblMessage.Length > 0 Then
             For c As Integer = 0 To arrLblMessage.Length - 1
                 If arrLblMessage(c) IsNot Nothing Then
 
@@ -285,7 +285,9 @@ Partial Public Class frmUserDeposit
                 arrCheckSlipSignedbyOut(l_LoopIndex).Name = "chkDPHold" & l_LoopIndex
                 arrCheckSlipSignedbyOut(l_LoopIndex).TabIndex = l_LoopIndex + 10
                 arrCheckSlipSignedbyOut(l_LoopIndex).Visible = True
+                RemoveHandler CType(arrCheckSlipSignedbyOut(l_LoopIndex), Windows.Forms.CheckBox).CheckedChanged, AddressOf TextKeyUp
                 AddHandler CType(arrCheckSlipSignedbyOut(l_LoopIndex), Windows.Forms.CheckBox).CheckedChanged, AddressOf TextKeyUp
+                CType(arrCheckSlipSignedbyOut(l_LoopIndex), Windows.Forms.CheckBox).Checked = False
 
                 If arrTextNameOfTheRegistree(l_LoopIndex) Is Nothing Then
                     arrTextNameOfTheRegistree(l_LoopIndex) = New cmpTextbox(bthSelectedButton)
@@ -300,13 +302,14 @@ Partial Public Class frmUserDeposit
                     AddHandler arrTextNameOfTheRegistree(l_LoopIndex).KeyPress, AddressOf TextKeyPress
                     AddHandler arrTextNameOfTheRegistree(l_LoopIndex).KeyUp, AddressOf TextKeyUp
                 End If
-                ' This box's text is not cleared here, and neither are the remarks box or the
-                ' slip, issuer and confirmation checkboxes. A reused control keeps the value from
+                ' This box's text is cleared here, as are the remarks box and the slip, issuer
+                ' and confirmation checkboxes, so a reused control does not keep the value from
                 ' its previous deposit.
                 arrTextNameOfTheRegistree(l_LoopIndex).Location = New System.Drawing.Point(510, 225 + ((l_LoopIndex - iCounter) * 30))
                 arrTextNameOfTheRegistree(l_LoopIndex).Name = "txtDepositQty" & l_LoopIndex
                 arrTextNameOfTheRegistree(l_LoopIndex).TabIndex = l_LoopIndex + 10
                 arrTextNameOfTheRegistree(l_LoopIndex).Visible = True
+                CType(arrTextNameOfTheRegistree(l_LoopIndex), Windows.Forms.TextBox).Text = BLANK
 
                 If arrCheckSlipProper(l_LoopIndex) Is Nothing Then
                     arrCheckSlipProper(l_LoopIndex) = New cmpCheckbox(bthSelectedButton)
@@ -321,7 +324,9 @@ Partial Public Class frmUserDeposit
                 arrCheckSlipProper(l_LoopIndex).Name = "chkDRMultiple" & l_LoopIndex
                 arrCheckSlipProper(l_LoopIndex).TabIndex = l_LoopIndex + 10
                 arrCheckSlipProper(l_LoopIndex).Visible = True
+                RemoveHandler CType(arrCheckSlipProper(l_LoopIndex), Windows.Forms.CheckBox).CheckedChanged, AddressOf TextKeyUp
                 AddHandler CType(arrCheckSlipProper(l_LoopIndex), Windows.Forms.CheckBox).CheckedChanged, AddressOf TextKeyUp
+                CType(arrCheckSlipProper(l_LoopIndex), Windows.Forms.CheckBox).Checked = False
 
                 If arrTextOtherRemarks(l_LoopIndex) Is Nothing Then
                     arrTextOtherRemarks(l_LoopIndex) = New cmpTextbox(bthSelectedButton)
@@ -340,6 +345,7 @@ Partial Public Class frmUserDeposit
                 arrTextOtherRemarks(l_LoopIndex).Name = "txtSerialNo" & l_LoopIndex
                 arrTextOtherRemarks(l_LoopIndex).TabIndex = l_LoopIndex + 10
                 arrTextOtherRemarks(l_LoopIndex).Visible = True
+                CType(arrTextOtherRemarks(l_LoopIndex), Windows.Forms.TextBox).Text = BLANK
 
                 If arrTextDepositQty(l_LoopIndex) Is Nothing Then
                     arrTextDepositQty(l_LoopIndex) = New cmpTextbox(bthSelectedButton)
@@ -412,7 +418,9 @@ Partial Public Class frmUserDeposit
                 arrCheckIssuerNotified(l_LoopIndex).Name = "txtDateOfCertificates" & l_LoopIndex
                 arrCheckIssuerNotified(l_LoopIndex).TabIndex = l_LoopIndex + 10
                 arrCheckIssuerNotified(l_LoopIndex).Visible = True
+                RemoveHandler CType(arrCheckIssuerNotified(l_LoopIndex), Windows.Forms.CheckBox).CheckedChanged, AddressOf TextKeyUp
                 AddHandler CType(arrCheckIssuerNotified(l_LoopIndex), Windows.Forms.CheckBox).CheckedChanged, AddressOf TextKeyUp
+                CType(arrCheckIssuerNotified(l_LoopIndex), Windows.Forms.CheckBox).Checked = False
 
                 If arrCheckLetterOfConfirmation(l_LoopIndex) Is Nothing Then
                     arrCheckLetterOfConfirmation(l_LoopIndex) = New cmpCheckbox(bthSelectedButton)
@@ -427,7 +435,9 @@ Partial Public Class frmUserDeposit
                 arrCheckLetterOfConfirmation(l_LoopIndex).Name = "chkSlipSignedbyOut" & l_LoopIndex
                 arrCheckLetterOfConfirmation(l_LoopIndex).TabIndex = l_LoopIndex + 10
                 arrCheckLetterOfConfirmation(l_LoopIndex).Visible = True
+                RemoveHandler CType(arrCheckLetterOfConfirmation(l_LoopIndex), Windows.Forms.CheckBox).CheckedChanged, AddressOf TextKeyUp
                 AddHandler CType(arrCheckLetterOfConfirmation(l_LoopIndex), Windows.Forms.CheckBox).CheckedChanged, AddressOf TextKeyUp
+                CType(arrCheckLetterOfConfirmation(l_LoopIndex), Windows.Forms.CheckBox).Checked = False
 
                 If arrTextFolio(l_LoopIndex) Is Nothing Then
                     arrTextFolio(l_LoopIndex) = New cmpTextbox(bthSelectedButton)
@@ -507,6 +517,9 @@ Partial Public Class frmUserDeposit
                 ' upper-cased too, so entries match regardless of case. An entry found anywhere in
                 ' the text blocks the row.
                 l_sSubText = UCase(l_sSubText).Trim()
+                arrTextDepositType(l_LoopIndex).Enabled = True
+                arrTextDepositQty(l_LoopIndex).Enabled = True
+                arrTextDepositAmount(l_LoopIndex).Enabled = True
 
                 ' The not-allowed list is applied only when bLoadComboFromDB is False.
                 If bLoadComboFromDB = False Then
@@ -521,9 +534,9 @@ Partial Public Class frmUserDeposit
                                     ' handler must cope with a missing e.
                                     TextKeyUp(arrTextDepositAmount(l_LoopIndex), Nothing)
                                     TextKeyUp(arrTextDepositQty(l_LoopIndex), Nothing)
-                                    ' Nothing in this method sets Enabled back to True. A reused
-                                    ' control disabled here therefore stays disabled when a later
-                                    ' call gives its slot a different deposit.
+                                    ' Enabled is set back to True for each row before this check,
+                                    ' so a reused control disabled here is enabled again when a
+                                    ' later call gives its slot an allowed deposit.
                                     arrTextDepositType(l_LoopIndex).Enabled = False
                                     arrTextDepositQty(l_LoopIndex).Enabled = False
                                     arrTextDepositAmount(l_LoopIndex).Enabled = False

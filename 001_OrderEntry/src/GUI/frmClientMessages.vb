@@ -156,8 +156,8 @@ Public Class frmClientMessages
       ' Lines that fit on a page, e.g. a margin height of 900 over a font height of 15 gives 60.
       newY = e.MarginBounds.Height / objPrintFont.GetHeight(e.Graphics)
       objCurrentLine = lstClientMessages.Lines(mintPrintStartLine)
-      ' In VB an empty string equals Nothing, so a blank line also ends the page.
-      While (intLinesOnEachPage < newY) And Not (objCurrentLine = Nothing)
+      ' Is Nothing is used because in VB an empty string equals Nothing.
+      While (intLinesOnEachPage < newY) And Not (objCurrentLine Is Nothing)
         intY = intTop + (intLinesOnEachPage * objPrintFont.GetHeight(e.Graphics))
         e.Graphics.DrawString(objCurrentLine, objPrintFont, objSolidBrush, intLeft, intY, New StringFormat())
         intLinesOnEachPage += 1
@@ -167,8 +167,8 @@ Public Class frmClientMessages
           objCurrentLine = Nothing
         End If
       End While
-      ' Another page is requested only when the next line is not blank.
-      If Not objCurrentLine Is Nothing AndAlso objCurrentLine.Trim.Length > 0 Then
+      ' Another page is requested only when a next line exists.
+      If Not objCurrentLine Is Nothing Then
         e.HasMorePages = True
         mintPrintStartLine += intLinesOnEachPage
       Else

@@ -182,6 +182,7 @@ Namespace LocalDb
                         End If
                         If Not mArrUserRemovedFields.Contains(iSfId) Then
                             mArrUserRemovedFields.Add(iSfId)
+                            mblnColumnsSettings_Changed = True
                         End If
                     End If
                 Catch e As Exception
@@ -235,6 +236,7 @@ Namespace LocalDb
                     ' screen.
                     If Not Me.CheckIfSummaryTypeTable() Then Me.UpdateUserSettings()
                     Me.LoadUserScreenFields()
+                    Me.RemoveUserRemovedFields()
                     ' Must follow LoadUserScreenFields. It rebuilds the columns of mdatDBRows from
                     ' the display fields just loaded.
                     Me.GenerateDisplayColumnNames()
@@ -449,6 +451,7 @@ Namespace LocalDb
                             End While
                         End If
                     Catch ex As Exception
+                        Throw
                     Finally
                         If iobjDataReader Is Nothing = False Then
                             iobjDataReader.Close()
@@ -620,6 +623,7 @@ Namespace LocalDb
                             ' the net position view. With 10 display fields the row has 14 items
                             ' and indexes 10 to 13 are passed here.
                             iintCntr = idrApp.ItemArray.Length
+                            HTValues.Item(ScreensConstants.EXCHANGE) = idrApp.Item(exchangeFldPosn)
                             ZALRORO.StartOfDayPositions.storeSDBSQtyNAmnt(CStr(HTValues.Item(ScreensConstants.USER_NET_AMOUNT)), CStr(HTValues.Item(ScreensConstants.USER_NET_QUANTITY)), CStr(HTValues.Item(ScreensConstants.MARKET_NET_AMOUNT)), CStr(HTValues.Item(ScreensConstants.MARKET_NET_QUANTITY)), CLng(idrApp.ItemArray(iintCntr - 4)), CLng(idrApp.ItemArray(iintCntr - 3)), CLng(idrApp.ItemArray(iintCntr - 2)), CLng(idrApp.ItemArray(iintCntr - 1)), CStr(HTValues.Item(ScreensConstants.EXCHANGE)), ZALRORO.StartOfDayPositions.DBPath)
                             HTValues.Clear()
                         End If
@@ -650,7 +654,11 @@ Namespace LocalDb
                                 If intColCount(intI) <> 0 Then
                                     ' Averaged footer cell: the running total divided by the count
                                     ' of non-zero values, rounded to 4 places.
-                                    strColCount += CStr(Convert.ToDouble(FormatNumber(CDbl(istrDBData(intI)) / intBQColCount(intI), 4)))
+                                    If intBQColCount(intI) = 0 Then
+                                        strColCount += CStr(0)
+                                    Else
+                                        strColCount += CStr(Convert.ToDouble(FormatNumber(CDbl(istrDBData(intI)) / intBQColCount(intI), 4)))
+                                    End If
                                 Else
                                     If istrDBData(intI).ToString = ScreensConstants.UtilityConstants.blankString OrElse istrDBData(intI).ToString = ScreensConstants.UtilityConstants.nullValue Then
                                         strColCount += ScreensConstants.UtilityConstants.nullValue
@@ -1058,7 +1066,7 @@ Namespace LocalDb
                                         DispVal = CStr(tmpval * 1000 / intConversion10000)
                                         DispVal = CStr(CDbl(DispVal) / 100)
                                     End If
-                                ElseIf intMarketId = Constants.General.MKT_EQUITY_VALUE AndAlso intMarketId = Constants.General.MKT_DERIVATIVE_VALUE Then
+                                ElseIf intMarketId = Constants.General.MKT_EQUITY_VALUE OrElse intMarketId = Constants.General.MKT_DERIVATIVE_VALUE Then
                                     DispVal = CStr(tmpval / intConversion10000)
                                 End If
                             ElseIf intExchangeId = Constants.General.EX_MCX_VALUE AndAlso intMarketId = Constants.General.MKT_COMMODITIES_VALUE Then
@@ -1424,6 +1432,8 @@ Namespace LocalDb
                 If Not iiCmnd Is Nothing AndAlso Not iiCmnd.Transaction Is Nothing Then iiCmnd.Transaction.Commit()
             Catch ex As Exception
                 If Not iiCmnd Is Nothing AndAlso Not iiCmnd.Transaction Is Nothing Then iiCmnd.Transaction.Rollback()
+                Logger.WriteLog(ScreensConstants.LogMessageConstants.UPDATING_SCREEN_LAYOUT_LOCAL_DB + ex.Message)
+                Throw
             End Try
 
         End Sub
@@ -2358,7 +2368,8 @@ Namespace LocalDb
                 Dim lIsInsideBraces As Boolean
                 Dim lIsOutsideBraces As Boolean
 
-                For i As Integer = 0 To (lCharArray.Length - 1)
+                Dim i As Integer = 0
+                While i < lCharArray.Length
                     If CStr(lCharArray(i)) = ScreensConstants.CONCATE_OPN Then
 
                         lIsInsideBraces = True
@@ -2416,7 +2427,8 @@ Namespace LocalDb
 
                     End If
 
-                Next
+                    i += 1
+                End While
 
 
                 Return RemoveExtraCharacterFromOperator(lCharArray)

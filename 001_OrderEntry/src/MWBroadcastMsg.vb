@@ -129,7 +129,7 @@ Public Class MWBroadcastMsgColl
 
                     If htValues IsNot Nothing AndAlso htValues.Count > 0 Then
 
-                        ReDim pstrReturnValues(htValues.Count)
+                        ReDim pstrReturnValues(htValues.Count - 1)
 
                         Dim objMWBroadcastMsg As MWBroadcastMsg = Nothing
                         Dim intCount As Integer = 0

@@ -27,7 +27,7 @@ Public Class MenuDataAccess
 
             Dim strQuery As String
             Dim cmd As SQLiteCommand
-            Dim res As SQLiteDataReader
+            Dim res As SQLiteDataReader = Nothing
 
             strQuery = fn.큪큩()
 
@@ -36,15 +36,20 @@ Public Class MenuDataAccess
             cmd.Connection = Connection
             cmd.CommandText = strQuery
 
-            res = cmd.ExecuteReader()
-            While (res.Read())
-                ' Rows with an empty key are skipped. For duplicate keys the first row is kept.
-                If Not String.IsNullOrEmpty(res(fn.퀯큯()).ToString()) Then
-                    If Not htShortcuts.ContainsKey(res(fn.퀯큯())) Then
-                        htShortcuts.Add(res(fn.퀯큯()), res(fn.큪큄()))
+            Try
+                res = cmd.ExecuteReader()
+                While (res.Read())
+                    ' Rows with an empty key are skipped. For duplicate keys the first row is kept.
+                    If Not String.IsNullOrEmpty(res(fn.퀯큯()).ToString()) Then
+                        If Not htShortcuts.ContainsKey(res(fn.퀯큯())) Then
+                            htShortcuts.Add(res(fn.퀯큯()), res(fn.큪큄()))
+                        End If
                     End If
-                End If
-            End While
+                End While
+            Finally
+                If res IsNot Nothing Then res.Close()
+                cmd.Dispose()
+            End Try
 
             Return htShortcuts
         Catch ex As Exception

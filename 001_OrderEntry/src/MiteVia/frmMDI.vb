@@ -630,7 +630,7 @@ Partial Public Class frmMDI
                 If (objStreamQueue IsNot Nothing) Then
                     objStreamQueue.Enqueue(messageArrivedEventArgs)
                 End If
-            Else
+            ElseIf (Not isMessageQueued) Then
                 NumericCorrespondingID.Clear()
             End If
 

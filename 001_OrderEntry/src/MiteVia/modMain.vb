@@ -142,8 +142,9 @@ Partial Module modMain
             If callback IsNot Nothing Then
                 AddHandler objHttpHelper.OnHTTPResponseCompleted, CType(callback, HTTPRequestHelper.HTTPHelper.ResponseReturned)
                 objHttpHelper.sendThread()
+            Else
+                objHttpHelper.send()
             End If
-            objHttpHelper.send()
         Catch ex As Exception
             Infrastructure.Logger.WriteLog("" & ex.Message)
         End Try
@@ -499,6 +500,7 @@ Partial Module modMain
                     If gDictLimit_CircuitPrice.ContainsKey(strToken1) Then strToken1 = ""
                     If gDictLimit_CircuitPrice.ContainsKey(strToken2) Then strToken2 = ""
                 End If
+                strTokens = strToken1 & "" & strToken2
             End If
 
             ' Whitespace-only counts as empty, so a request with every token cleared is logged and

@@ -345,7 +345,7 @@ Partial Public Class MultiLegOrderEntryControl
             ' Spreads, which the KeyDown handler also lets go below zero, accept '-' as well. ZALVITRO
             ' derivatives qualify by fSpreadSuffix on the symbol text as well as by the contract
             ' flag.
-            If (((ScriptDetail.ExchangeId = EX_USE_VALUE) OrElse (ScriptDetail.ExchangeId = EX_ZALVITRO_VALUE)) AndAlso (ScriptDetail.ExchangeId = MKT_CURRENCY_VALUE) AndAlso CType(ScriptDetail, ContractBase).IsSpreadContract) OrElse ((ScriptDetail.ExchangeId = EX_NSE_VALUE) AndAlso ((ScriptDetail.MarketId = 200) OrElse (ScriptDetail.MarketId = 400)) AndAlso CType(ScriptDetail, ContractBase).IsSpreadContract) OrElse ((ScriptDetail.ExchangeId = EX_ZALVITRO_VALUE) AndAlso (ScriptDetail.MarketId = MKT_DERIVATIVE_VALUE) AndAlso (txtScriptID.Text.Trim().ToUpper().EndsWith(fSpreadSuffix) OrElse CType(ScriptDetail, ContractBase).IsSpreadContract)) Then
+            If (((ScriptDetail.ExchangeId = EX_USE_VALUE) OrElse (ScriptDetail.ExchangeId = EX_ZALVITRO_VALUE)) AndAlso (ScriptDetail.MarketId = MKT_CURRENCY_VALUE) AndAlso CType(ScriptDetail, ContractBase).IsSpreadContract) OrElse ((ScriptDetail.ExchangeId = EX_NSE_VALUE) AndAlso ((ScriptDetail.MarketId = 200) OrElse (ScriptDetail.MarketId = 400)) AndAlso CType(ScriptDetail, ContractBase).IsSpreadContract) OrElse ((ScriptDetail.ExchangeId = EX_ZALVITRO_VALUE) AndAlso (ScriptDetail.MarketId = MKT_DERIVATIVE_VALUE) AndAlso (txtScriptID.Text.Trim().ToUpper().EndsWith(fSpreadSuffix) OrElse CType(ScriptDetail, ContractBase).IsSpreadContract)) Then
                 If Not e.Handled Then
                     e.Handled = True
                     If Not (Not IsNumeric(e.KeyChar) AndAlso AscW(e.KeyChar) <> 8 AndAlso AscW(e.KeyChar) <> 46 AndAlso AscW(e.KeyChar) <> 9 AndAlso e.KeyChar <> "/"c) OrElse (e.KeyChar = "-"c) Then
@@ -461,7 +461,7 @@ Partial Public Class MultiLegOrderEntryControl
                 blnIsPriceIncremented = True
             ElseIf dblTickSzValue > 0.0 AndAlso e.KeyCode = Keys.Down Then
 
-                If (ScriptDetail.MarketId = MKT_DERIVATIVE_VALUE AndAlso ScriptDetail.MarketId = EX_ZALVITRO_VALUE) AndAlso _
+                If (ScriptDetail.MarketId = MKT_DERIVATIVE_VALUE AndAlso ScriptDetail.ExchangeId = EX_ZALVITRO_VALUE) AndAlso _
                      ((txtScriptID.Text.Trim.Substring(txtScriptID.Text.Trim.Length - 3) = "SDS")) Then
                     If txtScriptID.Text.Length > 6 Then
                         txtBox.Text = CType((dblRate - dblTickSzValue), Double)
@@ -908,8 +908,8 @@ Partial Public Class MultiLegOrderEntryControl
     Private Sub cboMkt_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboMkt.SelectedIndexChanged
         ' Set changeMarket to False before changing cboMkt from code to skip this handler.
         If Not changeMarket Then Return
-        If Not (cboMkt.Text = Market_Commodities.Market AndAlso cboMkt.Text = Market_Currency.Market AndAlso _
-           cboMkt.Text = Market_Indices.Market) OrElse cboMkt.Text <> Market_Derivative.Market Then
+        If Not (cboMkt.Text = Market_Commodities.Market OrElse cboMkt.Text = Market_Currency.Market OrElse _
+           cboMkt.Text = Market_Indices.Market) AndAlso cboMkt.Text <> Market_Derivative.Market Then
 
             MessageBox.Show(clstrNoEQD, UtilityUniserialVersionName)
             Return
@@ -939,8 +939,10 @@ Partial Public Class MultiLegOrderEntryControl
             txtZALVITROCurrScripCode.SendToBack()
             txtZALVITROCurrScripID.SendToBack()
 
-            Dim lscp As IScript = mobjUtilityScip.GetScriptByToken(CInt(EX_NSE_VALUE), CLng(txtDerScripcode.Text), CInt(MKT_DERIVATIVE_VALUE), False)
-            ScriptDetail = lscp
+            If txtDerScripcode.Text.Trim.Length > 0 Then
+                Dim lscp As IScript = mobjUtilityScip.GetScriptByToken(CInt(EX_NSE_VALUE), CLng(txtDerScripcode.Text), CInt(MKT_DERIVATIVE_VALUE), False)
+                ScriptDetail = lscp
+            End If
         ElseIf ExchangeID = EX_ZALVITRO_VALUE AndAlso cboMkt.Text = MKT_DERIVATIVE Then
 
             Market = cboMkt.Text
@@ -961,8 +963,10 @@ Partial Public Class MultiLegOrderEntryControl
             txtZALVITROCurrScripCode.SendToBack()
             txtZALVITROCurrScripID.SendToBack()
 
-            Dim lscp As IScript = mobjUtilityScip.GetScriptByToken(CInt(EX_ZALVITRO_VALUE), CLng(txtZALVITRODerScripCode.Text), CInt(MKT_DERIVATIVE_VALUE), False)
-            ScriptDetail = lscp
+            If txtZALVITRODerScripCode.Text.Trim.Length > 0 Then
+                Dim lscp As IScript = mobjUtilityScip.GetScriptByToken(CInt(EX_ZALVITRO_VALUE), CLng(txtZALVITRODerScripCode.Text), CInt(MKT_DERIVATIVE_VALUE), False)
+                ScriptDetail = lscp
+            End If
 
             txtZALVITRODerScripCode.TabStop = True
             txtZALVITRODerScripId.TabStop = True
@@ -997,8 +1001,10 @@ Partial Public Class MultiLegOrderEntryControl
             txtZALVITROCurrScripCode.BringToFront()
             txtZALVITROCurrScripID.BringToFront()
 
-            Dim lscp As IScript = mobjUtilityScip.GetScriptByToken(CInt(EX_ZALVITRO_VALUE), CLng(txtZALVITROCurrScripCode.Text), CInt(MKT_CURRENCY_VALUE), False)
-            ScriptDetail = lscp
+            If txtZALVITROCurrScripCode.Text.Trim.Length > 0 Then
+                Dim lscp As IScript = mobjUtilityScip.GetScriptByToken(CInt(EX_ZALVITRO_VALUE), CLng(txtZALVITROCurrScripCode.Text), CInt(MKT_CURRENCY_VALUE), False)
+                ScriptDetail = lscp
+            End If
 
             txtZALVITRODerScripCode.TabStop = False
             txtZALVITRODerScripId.TabStop = False
@@ -1048,8 +1054,10 @@ Partial Public Class MultiLegOrderEntryControl
             txtZALVITROCurrScripID.TabStop = False
 
 
-            Dim lscp As IScript = mobjUtilityScip.GetScriptByToken(CInt(EX_ZALVITRO_VALUE), CLng(txtBSEEQScripCode.Text), CInt(MKT_EQUITY_VALUE), False)
-            ScriptDetail = lscp
+            If txtBSEEQScripCode.Text.Trim.Length > 0 Then
+                Dim lscp As IScript = mobjUtilityScip.GetScriptByToken(CInt(EX_ZALVITRO_VALUE), CLng(txtBSEEQScripCode.Text), CInt(MKT_EQUITY_VALUE), False)
+                ScriptDetail = lscp
+            End If
             ' Equity scripts carry no expiry, so the box is cleared.
             ExpiryDate = fSTR_Empty
 

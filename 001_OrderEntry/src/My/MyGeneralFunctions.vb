@@ -215,7 +215,7 @@ Namespace My
                 MyMessage.Show(lexe.Message, SystemName, callingControl.Name, CustomDialogIcons.Error)
             End Try
             ' The reuse path exits earlier and leaves the cursor as it was.
-            callingControl.Cursor = System.Windows.Forms.Cursors.Default
+            If Not callingControl Is Nothing Then callingControl.Cursor = System.Windows.Forms.Cursors.Default
 
         End Sub
 
@@ -230,7 +230,7 @@ Namespace My
                                   Optional ByVal showTopMost As Boolean = True, Optional ByVal isMultiSelect As Boolean = True)
             Try
                 ' Reuse requires the same exchange, market and caller object.
-                If Not frmMarketStatistics Is Nothing AndAlso frmMarketStatistics.ExchangeId = lintExchangeID AndAlso frmMarketStatistics.MarketId = lintMarketID AndAlso frmMarketStatistics.Caller Is callingControl Then
+                If Not frmMarketStatistics Is Nothing AndAlso Not frmMarketStatistics.IsDisposed AndAlso frmMarketStatistics.ExchangeId = lintExchangeID AndAlso frmMarketStatistics.MarketId = lintMarketID AndAlso frmMarketStatistics.Caller Is callingControl Then
                     frmMarketStatistics.ExchangeId = lintExchangeID
                     frmMarketStatistics.MarketId = lintMarketID
                     frmMarketStatistics.MultiSelect = isMultiSelect
@@ -299,7 +299,7 @@ Namespace My
                 callingControl.Cursor = System.Windows.Forms.Cursors.Default
                 MyMessage.Show(lexe.Message, SystemName, callingControl.Name, CustomDialogIcons.Error)
             End Try
-            callingControl.Cursor = System.Windows.Forms.Cursors.Default
+            If Not callingControl Is Nothing Then callingControl.Cursor = System.Windows.Forms.Cursors.Default
 
         End Sub
 

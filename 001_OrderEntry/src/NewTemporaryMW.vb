@@ -19,6 +19,7 @@ Public Class NewTemporaryMW
     Private mintMarketWatchId As Integer
     Private mintSourceMarketWatchId As Integer
     Private mblnIsBasedOnStrikePrice As Boolean = False
+    Private mstrMarketWatchType As String
 
     ''' <summary>
     '''     Initializes a new instance of the <see cref="NewTemporaryMW" /> class.
@@ -34,6 +35,7 @@ Public Class NewTemporaryMW
                    Optional ByVal pblnMultiLegMW As Boolean = True)
 
         Me.mblnIsBasedOnStrikePrice = IsBasedOnStrikePrice
+        Me.mstrMarketWatchType = pstrMarketWatchType
         Try
             ' If the user database cannot be opened, the failure is only logged and no window
             ' appears.
@@ -190,6 +192,9 @@ Public Class NewTemporaryMW
             End If
 
         Catch ex As Exception
+            If pobjMWDataReader IsNot Nothing AndAlso Not pobjMWDataReader.IsClosed Then
+                pobjMWDataReader.Close()
+            End If
             Logger.WriteLog(a.fn.큈퀸() & ex.Message)
             Return False
         End Try
@@ -204,9 +209,9 @@ Public Class NewTemporaryMW
     Private Function CopyMarketWatchFields(ByVal pintMarketWatchId As Integer, ByVal pintNewMarketWatchId As Integer, ByRef pstrMarketWatchName As String) As Boolean
         Dim strComandText As String
 
-        ' The query suffix depends on the name matching this value and on the strike-price flag.
-        ' Other names use the base query with the source id appended.
-        If pstrMarketWatchName = a.fn.퀰퀺() Then
+        ' The query suffix depends on the watch type matching this value and on the strike-price flag.
+        ' Other types use the base query with the source id appended.
+        If Me.mstrMarketWatchType = a.fn.퀰퀺() Then
             If Not Me.mblnIsBasedOnStrikePrice Then
                 strComandText = a.fn.큈큍() & pintMarketWatchId & a.fn.큈퀶()
             Else

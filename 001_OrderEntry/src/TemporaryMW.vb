@@ -193,6 +193,9 @@ Public Class TemporaryMW
 
             Return False
         Catch ex As Exception
+            If Not pobjReader.IsClosed Then
+                pobjReader.Close()
+            End If
             Logger.WriteLog("" & ex.Message)
             Return False
         End Try

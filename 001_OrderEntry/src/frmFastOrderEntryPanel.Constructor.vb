@@ -276,7 +276,7 @@ Partial Public Class frmFastOrderEntryPanel
                 If intPercentage > 0 AndAlso intQty > 0 Then
                     Dim intCalculatedDisQty As Integer = 0
                     'Multiply the Qty to the Percentage
-                    intCalculatedDisQty = CInt(Math.Ceiling(intQty * (intPercentage / 100)))
+                    intCalculatedDisQty = CInt(Math.Ceiling(intQty * intPercentage / 100))
                     If intCalculatedDisQty > 0 Then
                         'set Calculated value to the Disclosed Quantity textbox
                         txtDisclosedQty.Text = intCalculatedDisQty

@@ -244,7 +244,7 @@ Partial Public Class BuySellCashControl
                         ' 150 at 10% gives 15, and 150 at 7% gives 10.5, which becomes 11.
                         If (dblDefActPerc > 0 AndAlso lngQtyTrdLot > 0) Then
                             Dim dblCalculatedDisclosedQty As Int32 = 0
-                            dblCalculatedDisclosedQty = Math.Ceiling(lngQtyTrdLot * (dblDefActPerc / 100))
+                            dblCalculatedDisclosedQty = Math.Ceiling(CDec(lngQtyTrdLot) * CDec(dblDefActPerc) / 100D)
                             If (dblCalculatedDisclosedQty > 0) Then
                                 txtDisclosedQty.Text = dblCalculatedDisclosedQty
                             Else

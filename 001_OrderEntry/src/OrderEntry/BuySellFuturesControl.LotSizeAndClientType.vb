@@ -113,7 +113,7 @@ Partial Public Class BuySellFuturesControl
                             ' Remaining quantity is the percentage of the entered quantity rounded
                             ' up to a whole board lot, e.g. 25% of 30 with lot 5 gives 7.5, then
                             ' 8, then 10; 25% of 10 gives 3, which is raised to 5.
-                            intPendingQty = System.Math.Ceiling(intSellQty * (dblPercent / 100))
+                            intPendingQty = System.Math.Ceiling(intSellQty * dblPercent / 100)
                             ' MCX orders are never rounded to the board lot here.
                             If mobjDerivativesOrderEntry.Exchange <> Constants.General.EX_MCX Then
                                 Dim intMod As Integer = intPendingQty Mod intBoardLot

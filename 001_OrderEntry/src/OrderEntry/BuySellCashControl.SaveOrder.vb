@@ -573,18 +573,21 @@ Namespace OrderEntry
                 End If
                 ' Controls are enabled only when values are kept or the order is bulk. EGR market
                 ' orders leave them as they were.
-                If Not m_blnIsNeedToClearValues OrElse m_objCashOrderEntry.UsedForBulkOrders Then
+                If Not m_blnIsNeedToClearValues OrElse (m_objCashOrderEntry IsNot Nothing AndAlso m_objCashOrderEntry.UsedForBulkOrders) Then
                     If strMarketId = Constants.General.MKT_EQUITY_VALUE Then
                         intTableIndex = m_objScripMaster.DTEXMKTINSTNMwise.Tables.IndexOf(mstrExchangeId & GetErrorCode.GET_TBL_SEPARATOR & Constants.General.MKT_EQUITY_VALUE & GetErrorCode.GET_TBL_SEPARATOR)
                     Else
                         intTableIndex = m_objScripMaster.DTEXMKTINSTNMwise.Tables.IndexOf(mstrExchangeId & GetErrorCode.GET_TBL_SEPARATOR & Constants.General.MKT_EGR_VALUE & GetErrorCode.GET_TBL_SEPARATOR)
                     End If
-                    If Not m_objCashOrderEntry.MarketID = CDbl(Constants.General.MKT_EGR_VALUE) Then
+                    If m_objCashOrderEntry Is Nothing OrElse Not m_objCashOrderEntry.MarketID = CDbl(Constants.General.MKT_EGR_VALUE) Then
                         cmbScripCode.Enabled = True
                         cmbSymbol.Enabled = True
                         scSymbolSearch.Enabled = True
                     End If
                 Else
+                    If m_objCashOrderEntry IsNot Nothing AndAlso m_objCashOrderEntry.DPOrder Then
+                        intTableIndex = m_objScripMaster.DTEXMKTINSTNMwise.Tables.IndexOf(mstrExchangeId & GetErrorCode.GET_TBL_SEPARATOR & strMarketId & GetErrorCode.GET_TBL_SEPARATOR)
+                    End If
                     cmbScripCode.Enabled = False
                     cmbSymbol.Enabled = False
                     scSymbolSearch.Enabled = False
@@ -595,7 +598,7 @@ Namespace OrderEntry
                     cmbScripCode.BringToFront()
                     cmbSymbol.SendToBack()
                     ' DP orders rebind the list even when the symbol controls were disabled above.
-                    If Not (m_blnIsNeedToClearValues AndAlso Not m_objCashOrderEntry.UsedForBulkOrders) OrElse m_objCashOrderEntry.DPOrder Then
+                    If Not (m_blnIsNeedToClearValues AndAlso Not (m_objCashOrderEntry IsNot Nothing AndAlso m_objCashOrderEntry.UsedForBulkOrders)) OrElse (m_objCashOrderEntry IsNot Nothing AndAlso m_objCashOrderEntry.DPOrder) Then
                         ' DisplayMember is set again after clearing DataSource, because clearing
                         ' the source resets it.
                         cmbScripCode.DataSource = Nothing

@@ -77,7 +77,7 @@ Partial Public Class BuySellCashControl
             Dim intDisclosedQty As Integer = 0
             ' Ceiling rounds any fraction up. With 15% of 1000 the result is 150, and 10% of 7
             ' (0.7) gives 1.
-            intDisclosedQty = CInt(Math.Ceiling(intQty * (intPercent / 100)))
+            intDisclosedQty = CInt(Math.Ceiling(intQty * intPercent / 100))
             If (intDisclosedQty > 0) Then
                 txtDisclosedQty.Text = intDisclosedQty
             Else
@@ -258,7 +258,7 @@ Partial Public Class BuySellCashControl
             Else
                 ' When there is no usable sub-user detail filter, the whole approval table is
                 ' bound unfiltered.
-                If ctlBackOfficeId.SubUserDetail <> "" Then
+                If ctlBackOfficeId.SubUserDetail = "" Then
                     cmbSubUserDetails.DataSource = AllMasters.apApprovalDetails
                     If AllMasters.apApprovalDetails IsNot Nothing Then
                         cmbSubUserDetails.DisplayMember = AllMasters.apApprovalDetails.Columns(Constants.General.DefaultSubUserDetail).ToString

@@ -148,7 +148,7 @@ Partial Public Class BuySellCashControl
         Me.DoubleBuffered = True
         ' IOC orders clear and disable the trigger price and disclosed quantity. Nothing in this
         ' handler enables them again.
-        If Me.cmbDelivery.SelectedText = Constants.General.RETEN_IOC Then
+        If Me.cmbDelivery.Text = Constants.General.RETEN_IOC Then
             txtTriggerPrice.Text = Constants.General.DotBlank
             txtTriggerPrice.Enabled = False
 

@@ -71,7 +71,7 @@ Partial Public Class BuySellFuturesControl
                     ' ZALVITRO commodities scale by 10,000, so a TickSize of 100 gives a step of 0.01.
                     incrementValue = Double.Parse(BLOrderEntry.ContractInfo.TickSize.ToString) / 10000
                 ElseIf _BusinessLogic.EMS.GetExchangeId(BLOrderEntry.Exchange) = EX_NSE_VALUE AndAlso _BusinessLogic.EMS.GetMarketId(BLOrderEntry.Market) = MKT_COMMODITIES_VALUE Then
-                    incrementValue = Double.Parse(BLOrderEntry.ContractInfo.TickSize.ToString) / 100
+                    incrementValue = Double.Parse(BLOrderEntry.ContractInfo.TickSize.ToString) / 10000
                 Else
                     ' The default scale is 100, so a TickSize of 5 gives a step of 0.05.
                     incrementValue = Double.Parse(BLOrderEntry.ContractInfo.TickSize.ToString) / 100
@@ -107,8 +107,8 @@ Partial Public Class BuySellFuturesControl
                     End If
                 End If
                 If _BusinessLogic.EMS.GetMarketId(BLOrderEntry.Market) = MKT_CURRENCY_VALUE Then
-                    ' In this reload path both ZALVITRO and NSE commodities divide the tick size by
-                    ' 10,000, while the cached path above divides NSE commodities by 100.
+                    ' In this reload path, as in the cached path above, both ZALVITRO and NSE
+                    ' commodities divide the tick size by 10,000.
                     ' isNegativeTickApplied is also set only in the cached path, so a currency
                     ' contract reloaded here follows the non-currency rules below.
                     incrementValue = Double.Parse(BLOrderEntry.ContractInfo.TickSize.ToString) / 10000000
@@ -173,7 +173,7 @@ Partial Public Class BuySellFuturesControl
                         If ScriptCode.Symbol.Length > 6 Then
                             priceTextBox.Text = CStr(stopLossPrice - incrementValue)
                         End If
-                    ElseIf Not ((stopLossPrice = incrementValue) AndAlso (stopLossPrice <> incrementValue) AndAlso isNegativeTickApplied = False) OrElse BLOrderEntry.ContractInfo.IsSpreadContract = True Then
+                    ElseIf Not ((stopLossPrice = incrementValue) AndAlso isNegativeTickApplied = False) OrElse BLOrderEntry.ContractInfo.IsSpreadContract = True Then
                         If ScriptCode.Symbol.Length > 6 Then
                             priceTextBox.Text = CStr(stopLossPrice - incrementValue)
                         Else
@@ -266,7 +266,7 @@ Partial Public Class BuySellFuturesControl
                     ' 29649 × 0.0025 = 74.1225.
                     priceTextBox.Text = CStr(Math.Round((Math.Round(CType(priceTextBox.Text, Double) / incrementValue, MidpointRounding.AwayFromZero) * incrementValue), 4))
                     If Not priceTextBox.Text.IndexOf(Globals.fn.strng) > 0 Then
-                        priceTextBox.Text = CType(Me.txtPrice, TextBox).Text + Globals.fn.two_zeros
+                        priceTextBox.Text = priceTextBox.Text + Globals.fn.two_zeros
                     Else
                         'We get the string after the decimal point and then,
                         'the switch
@@ -321,11 +321,8 @@ Partial Public Class BuySellFuturesControl
                     'pricetoround_arrow_key_comm
                     If Not CType(priceTextBox.Text.Trim, Double) = 0 Then
                         If e.KeyCode = Keys.Down Then
-                            ' Down here rounds to a whole number, because Math.Round is given no
-                            ' digit count, and it uses the default to-even midpoint rule. With a
-                            ' tick of 0.01, 100.37 becomes 100.36 and then 100; 2.5 would become
-                            ' 2.
-                            priceTextBox.Text = CStr(Math.Round(stopLossPrice - incrementValue))
+                            ' Down steps one tick and rounds to 2 decimals, like Up below.
+                            priceTextBox.Text = CStr(Math.Round(stopLossPrice - incrementValue, 2))
                         Else
                             ' Up snaps to the tick grid at 2 decimals, and the padding below then
                             ' extends the value to the DecimalLocator width.
@@ -443,7 +440,7 @@ Partial Public Class BuySellFuturesControl
 
     Private Sub SopLimitPrice_Enter(ByVal sender As Object, ByVal e As System.EventArgs)
         ''Merged From VB6 code as It is
-        CType(Me.txtQuantity, TextBox).SelectAll()
+        CType(Me.txtPrice, TextBox).SelectAll()
     End Sub
 
     ''' <summary>

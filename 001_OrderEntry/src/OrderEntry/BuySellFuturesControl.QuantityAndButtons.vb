@@ -75,10 +75,9 @@ Partial Public Class BuySellFuturesControl
 
                 If objCmpTxtBoardLot.Text.Trim().Length > 0 Then
                     If Not CInt(objCmpTxtBoardLot.Text) = objBoardLot Then
-                        ' Steps down one lot, rounding quantity/lot to the nearest whole number
-                        ' with banker's rounding: lot 50, 120 gives 1.4, so 50; 175 gives 2.5, so
-                        ' 100. A quantity equal to one lot stays there.
-                        objCmpTxtBoardLot.Text = CInt(CInt(objCmpTxtBoardLot.Text) / objBoardLot - 1) * objBoardLot
+                        ' Steps down to the previous lot boundary: lot 50, 120 gives 100; 100
+                        ' gives 50; 30 gives 0. A quantity equal to one lot stays there.
+                        objCmpTxtBoardLot.Text = CInt(Math.Ceiling(CInt(objCmpTxtBoardLot.Text) / objBoardLot) - 1) * objBoardLot
                     End If
                     ' Down from 0 gives minus one lot, which is reset to one lot instead of going
                     ' negative.
@@ -89,9 +88,9 @@ Partial Public Class BuySellFuturesControl
 
             ElseIf e.KeyCode = Keys.Up Then 'when up arrow key is clicked
                 If objCmpTxtBoardLot.Text.Trim().Length > 0 Then
-                    ' Lot 50, 120 gives 3.4, so 150. A zero lot makes the division infinite and
+                    ' Lot 50, 120 or 130 gives 150. A zero lot makes the division infinite and
                     ' CInt throw, which the Catch absorbs.
-                    objCmpTxtBoardLot.Text = CInt(CInt(objCmpTxtBoardLot.Text) / objBoardLot + 1) * objBoardLot
+                    objCmpTxtBoardLot.Text = CInt(Math.Floor(CInt(objCmpTxtBoardLot.Text) / objBoardLot) + 1) * objBoardLot
                 End If
             End If
 

@@ -163,7 +163,7 @@ Partial Public Class BuySellFuturesControl
                     If Me.GetCurrentScripInfo().Symbol.Length > 6 Then
                         priceValueText.Text = CType(actualPrice - tickSize, String)
                     End If
-                ElseIf Not (actualPrice = tickSize AndAlso actualPrice <> tickSize AndAlso isCurrencyContract = False) OrElse m_derivativesOEForm.ContractInfo.IsSpreadContract Then
+                ElseIf Not (actualPrice = tickSize AndAlso isCurrencyContract = False) OrElse m_derivativesOEForm.ContractInfo.IsSpreadContract Then
                     If Me.GetCurrentScripInfo.Symbol.Length > 6 Then
                         priceValueText.Text = CType(actualPrice - tickSize, String)
                     Else

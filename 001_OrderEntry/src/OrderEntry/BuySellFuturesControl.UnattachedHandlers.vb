@@ -45,9 +45,9 @@ Partial Public Class BuySellFuturesControl
                                     ' When the contract's DecimalLocator is set and is smaller
                                     ' than the preferred fraction digits, only that many trailing
                                     ' characters are selected.
-                                    txtPrice.Select(txtPrice.Text.Length - _objOrderEntry.ContractInfo.DecimalLocator, _objOrderEntry.ContractInfo.DecimalLocator)
+                                    txtPrice.Select(Math.Max(0, txtPrice.Text.Length - _objOrderEntry.ContractInfo.DecimalLocator), _objOrderEntry.ContractInfo.DecimalLocator)
                                 Else
-                                    txtPrice.Select(txtPrice.Text.Length - lintFractionDigit, lintFractionDigit)
+                                    txtPrice.Select(Math.Max(0, txtPrice.Text.Length - lintFractionDigit), lintFractionDigit)
                                 End If
                             Else
                                 Dim lintDotSepIndex As Integer = txtPrice.Text.IndexOf(fn_Form.GetDotSep())
@@ -56,9 +56,9 @@ Partial Public Class BuySellFuturesControl
                                         ' Selects the DecimalLocator digits just left of the
                                         ' decimal separator. For "1234.50" with a locator of 2,
                                         ' that is "34".
-                                        txtPrice.Select(lintDotSepIndex - _objOrderEntry.ContractInfo.DecimalLocator, _objOrderEntry.ContractInfo.DecimalLocator)
+                                        txtPrice.Select(Math.Max(0, lintDotSepIndex - _objOrderEntry.ContractInfo.DecimalLocator), _objOrderEntry.ContractInfo.DecimalLocator)
                                     Else
-                                        txtPrice.Select(txtPrice.Text.Length - lintFractionDigit, lintFractionDigit)
+                                        txtPrice.Select(Math.Max(0, txtPrice.Text.Length - lintFractionDigit), lintFractionDigit)
                                     End If
                                 Else
                                     txtPrice.SelectAll()
@@ -168,15 +168,13 @@ Partial Public Class BuySellFuturesControl
             If e.KeyCode = Keys.Down Then
                 If txtBoxQuantityLots.Text.Trim.Length > 0 Then
                     If CInt(txtBoxQuantityLots.Text) <> lintBoardLotQuantity Then
-                        ' Steps down one whole lot from the current count. With a lot of 25, "75"
-                        ' becomes 75/25-1 = 2 lots = 50. A value exactly equal to one lot is left
-                        ' alone.
-                        txtBoxQuantityLots.Text = (CInt(CInt(txtBoxQuantityLots.Text) / lintBoardLotQuantity - 1) * lintBoardLotQuantity)
+                        ' Steps down to the previous lot boundary. With a lot of 25, "75" and
+                        ' "60" become 50. A value exactly equal to one lot is left alone.
+                        txtBoxQuantityLots.Text = (CInt(Math.Ceiling(CInt(txtBoxQuantityLots.Text) / lintBoardLotQuantity) - 1) * lintBoardLotQuantity)
                     End If
-                    ' A value below one lot goes negative here and is reset to a single lot. For
-                    ' example, "10" with a lot of 25 gives CInt(0.4-1) = -1, times 25 = -25, which
-                    ' becomes 25.
-                    If CInt(txtBoxQuantityLots.Text) < 0 Then txtBoxQuantityLots.Text = lintBoardLotQuantity
+                    ' A value that steps to zero or below is reset to a single lot. For
+                    ' example, "10" with a lot of 25 gives 0, which becomes 25.
+                    If CInt(txtBoxQuantityLots.Text) <= 0 Then txtBoxQuantityLots.Text = lintBoardLotQuantity
                 End If
             ElseIf e.KeyCode = Keys.Up Then
             End If

@@ -106,8 +106,8 @@ Namespace OrderEntry
                                     ' The remainder is turned back into price units by dividing by
                                     ' 10000000, so TickSize is read in 10^-7 units here. Example:
                                     ' price 82.5 at 1% gives 0.825, scaled 8250000. With TickSize
-                                    ' 25000 the remainder is 0, so the price becomes 82.5 - 0.825
-                                    ' = 81.675. A TickSize of 0 makes the Long Mod throw.
+                                    ' 25000 the remainder is 0, so the price becomes 82.5 + 0.825
+                                    ' = 83.325. A TickSize of 0 makes the Long Mod throw.
                                     Dim remainderValue As Double = CLng(UtilityValidateChar.ShiftDecimalInText(proTickSize, 7)) Mod tickSizeValue
                                     If remainderValue <> 0 Then
 
@@ -117,9 +117,9 @@ Namespace OrderEntry
                                             proTickSize = proTickSize - (remainderValue / 10000000)
                                         End If
                                     End If
-                                    ' The protected limit is the reference price less the
+                                    ' The protected limit is the reference price plus the
                                     ' protection amount.
-                                    proTickSizeValue = CStr(price - (proTickSize))
+                                    proTickSizeValue = CStr(price + (proTickSize))
                                     PriceDiffOrderEntry.Price = (proTickSizeValue)
                                 End If
                             ElseIf (PriceDiffOrderEntry.Exchange = EX_NSE AndAlso PriceDiffOrderEntry.MarketID = MKT_COMMODITIES_VALUE) Then
@@ -129,7 +129,7 @@ Namespace OrderEntry
                                     tickSizeValue = PriceDiffOrderEntry.ContractInfo.TickSize
                                     ' NSE commodities use 10^-4 units. Example: price 5000 at 0.5%
                                     ' gives 25, scaled 250000. TickSize 100 leaves remainder 0, so
-                                    ' the price is 5000 - 25 = 4975.
+                                    ' the price is 5000 + 25 = 5025.
                                     Dim remainderValue As Double = CLng(UtilityValidateChar.ShiftDecimalInText(proTickSize, 4)) Mod tickSizeValue
 
                                     If remainderValue <> 0 Then
@@ -139,7 +139,7 @@ Namespace OrderEntry
                                             proTickSize = proTickSize - (remainderValue / 10000)
                                         End If
                                     End If
-                                    proTickSizeValue = CStr(price - (proTickSize))
+                                    proTickSizeValue = CStr(price + (proTickSize))
                                     PriceDiffOrderEntry.Price = (proTickSizeValue)
                                 End If
                             Else
@@ -150,7 +150,7 @@ Namespace OrderEntry
                                     ' Here TickSize is in hundredths. Example: price 250 at 1.5%
                                     ' gives 3.75, scaled 375. TickSize 10 leaves remainder 5,
                                     ' which is subtracted as 0.05, giving 3.70 and a price of 250
-                                    ' - 3.70 = 246.3.
+                                    ' + 3.70 = 253.7.
                                     Dim remainderValue As Double = CLng(UtilityValidateChar.ShiftDecimalInText(proTickSize, 2)) Mod tickSizeValue
 
                                     If remainderValue <> 0 Then
@@ -170,8 +170,8 @@ Namespace OrderEntry
 
                                     End If
                                     ' CStr formats with the current culture, so under a
-                                    ' comma-decimal culture the stored price reads like "246,3".
-                                    proTickSizeValue = CStr(price - (proTickSize))
+                                    ' comma-decimal culture the stored price reads like "253,7".
+                                    proTickSizeValue = CStr(price + (proTickSize))
                                     PriceDiffOrderEntry.Price = (proTickSizeValue)
                                 End If
                             End If

@@ -182,9 +182,8 @@ Partial Public Class BuySellFuturesControl
                                     Else
                                         defaultDqQty += (quantity - tempNoOfLots)
                                     End If
-                                Else
-                                    defaultDqQty = CInt(TxtBxQty.Text)
                                 End If
+                                TxtBxDQty.Text = defaultDqQty
                             End If
                         End If
                     Else

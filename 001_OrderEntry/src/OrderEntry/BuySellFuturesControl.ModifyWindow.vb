@@ -276,7 +276,7 @@ Partial Public Class BuySellFuturesControl
 
         cmbSubUser.ResetControlDisplay = True
         cmbValidity.Text = EMPTY_STRING
-        chkGoodTillCancel.Text = EMPTY_STRING
+        chkGoodTillCancel.Checked = False
         cmbPortfolio.Text = EMPTY_STRING
         txtGoodTillDate.Text = EMPTY_STRING
 
@@ -423,9 +423,8 @@ Partial Public Class BuySellFuturesControl
                 End If
 
                 ContractControl.ChangeStrikeNOptionOnExpiryDate = COMBOTYPE_VALUE_OP
-                ' This reads the mode of the snapshot left by the previous AddOrder or EditOrder
-                ' call, before it is replaced below.
-                If m_objChangedOrderDetails.Mode = 2 Then
+                ' This reads the mode of the order entry created above.
+                If m_objOrderEntry.Mode = 2 Then
                     EnableDisablePanel(True, False)
                 Else
                     EnableDisablePanel(True, pblnPrcNQty)
@@ -670,8 +669,9 @@ Partial Public Class BuySellFuturesControl
         cmbSubUser.CheckInstrumentFlag = False   ''Purpose:Instrument wise Caching
         StopWatch.Start()
 
+        RemoveHandler ContractControl.ExpiryDateValueChanged, AddressOf BindCombobox
         AddHandler ContractControl.ExpiryDateValueChanged, AddressOf BindCombobox
-        cmbInternalCPCode.Items.Clear()
+        If cmbInternalCPCode.DataSource Is Nothing Then cmbInternalCPCode.Items.Clear()
         cmbInternalCPCode.Enabled = True
     End Sub
 

@@ -84,7 +84,7 @@ Partial Public Class BuySellFuturesControl
                             For i = 0 To alGetScript.Count - 1
                                 objorderinfo = alGetScript(i)
                                 ' Every returned item must be a DerivativesOrderInfo. Any other
-                                ' type makes the cast throw, and the empty Catch then drops the
+                                ' type makes the cast throw, and the Catch then drops the
                                 ' remaining items, the preference steps and the refocus.
                                 AddOrder(DirectCast(objorderinfo, DerivativesOrderInfo), CONSPLUS.NULL, False)
                             Next
@@ -96,7 +96,7 @@ Partial Public Class BuySellFuturesControl
                     Dim ActionOnReturn As String = ""
                     If Not String.IsNullOrEmpty(oDerivativesOrderEntry.OrderPrefSettings(23).Trim) Then
                         ' Preference 23 is text converted to Boolean, so it must read as "True",
-                        ' "False" or a number. Other text throws and ends the handler silently.
+                        ' "False" or a number. Other text throws and ends the handler.
                         bValue = oDerivativesOrderEntry.OrderPrefSettings(23).Trim
                     End If
                     If Not String.IsNullOrEmpty(oDerivativesOrderEntry.OrderPrefSettings(22).Trim) Then
@@ -115,6 +115,7 @@ Partial Public Class BuySellFuturesControl
             End If
             st = Nothing
         Catch ex As Exception
+            Infrastructure.Logger.WriteLog(ex.Message)
         End Try
     End Sub
 
@@ -175,9 +176,9 @@ Partial Public Class BuySellFuturesControl
                                     ' For example, "2500.25" with DecimalLocator 2 and a
                                     ' preference of 4 selects the last 2 characters, "25".
                                     If oDerivativesOrderEntry.ContractInfo.DecimalLocator > 0 AndAlso iOrderPreference > oDerivativesOrderEntry.ContractInfo.DecimalLocator Then
-                                        txtPrice.Select(txtPrice.Text.Length - oDerivativesOrderEntry.ContractInfo.DecimalLocator, oDerivativesOrderEntry.ContractInfo.DecimalLocator)
+                                        txtPrice.Select(Math.Max(0, txtPrice.Text.Length - oDerivativesOrderEntry.ContractInfo.DecimalLocator), oDerivativesOrderEntry.ContractInfo.DecimalLocator)
                                     Else
-                                        txtPrice.Select(txtPrice.Text.Length - iOrderPreference, iOrderPreference)
+                                        txtPrice.Select(Math.Max(0, txtPrice.Text.Length - iOrderPreference), iOrderPreference)
                                     End If
                                 Else
                                     ' This branch runs when the tick size is exactly 10000, or
@@ -253,7 +254,7 @@ Partial Public Class BuySellFuturesControl
             ' In mode 1, disclosed volume is recomputed as volume times lot size when the label
             ' shows lot units, and then locked. For example, 3 lots with BoardLotQuantity 100
             ' gives 300. NSE commodities use TradingLot instead. Non-numeric volume throws here,
-            ' and the empty Catch leaves the box enabled.
+            ' and the Catch leaves the box enabled.
             If oDerivativesOrderEntry.Mode = 1 Then
                 If Not (txtDisclosedVolume.Enabled = True) Then txtDisclosedVolume.Enabled = True
                 If oDerivativesOrderEntry.ExchangeID = EX_MCX_VALUE AndAlso lblDisclosedVolume.Text = LBL_DISCLOSED_VOLUME_LOT Then
@@ -266,6 +267,7 @@ Partial Public Class BuySellFuturesControl
                 txtDisclosedVolume.Enabled = False
             End If
         Catch ex As Exception
+            Infrastructure.Logger.WriteLog(ex.Message)
         End Try
     End Sub
 

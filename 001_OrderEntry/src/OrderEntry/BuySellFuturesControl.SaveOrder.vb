@@ -386,18 +386,18 @@ Partial Public Class BuySellFuturesControl
                     End If
                 Else
                     ' A spread contract whose market matches the order's market gets LIMIT only.
-                    If (objOrderEntryObj.ContractInfo Is Nothing OrElse objOrderEntryObj.ContractInfo.IsSpreadContract = False OrElse objOrderEntryObj.ContractInfo.MarketId <> objOrderEntryObj.MarketID) Then
-                        If objUserBusinessLogicInterface.GetMarketId(objOrderEntryObj.Market) <> Constants.General.MKT_SLB_VALUE Then
+                    If (objOrderEntryObj Is Nothing OrElse objOrderEntryObj.ContractInfo Is Nothing OrElse objOrderEntryObj.ContractInfo.IsSpreadContract = False OrElse objOrderEntryObj.ContractInfo.MarketId <> objOrderEntryObj.MarketID) Then
+                        If objOrderEntryObj Is Nothing OrElse objUserBusinessLogicInterface.GetMarketId(objOrderEntryObj.Market) <> Constants.General.MKT_SLB_VALUE Then
                             cmbPriceType.Items.Add(Constants.General.ORDER_TYPE_MKT)
                         End If
                         cmbPriceType.Items.Add(Constants.General.ORDER_TYPE_SL)
-                        If objUserBusinessLogicInterface.GetMarketId(objOrderEntryObj.Market) <> Constants.General.MKT_SLB_VALUE Then
+                        If objOrderEntryObj Is Nothing OrElse objUserBusinessLogicInterface.GetMarketId(objOrderEntryObj.Market) <> Constants.General.MKT_SLB_VALUE Then
                             If exchange <> Constants.General.EX_ZALVITRO_VALUE Then
                                 cmbPriceType.Items.Add(Constants.General.ORDER_TYPE_SLM)
                             End If
                         End If
                         If exchange = Constants.General.EX_ZALVITRO_VALUE Then
-                            If objUserBusinessLogicInterface.GetMarketId(objOrderEntryObj.Market) <> Constants.General.MKT_SLB_VALUE Then
+                            If objOrderEntryObj Is Nothing OrElse objUserBusinessLogicInterface.GetMarketId(objOrderEntryObj.Market) <> Constants.General.MKT_SLB_VALUE Then
                                 cmbPriceType.Items.Add(Constants.General.ORDER_TYPE_OCO)
                             End If
                         End If

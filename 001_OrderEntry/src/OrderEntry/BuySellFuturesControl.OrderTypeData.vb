@@ -65,7 +65,7 @@ Namespace OrderEntry
             ' GTC and good-till-days are extra choices for the currency market only.
             If lstrExchangeId <> General.EX_NCDEX_VALUE Then
                 If lstrExchangeId <> General.EX_ZALVITRO_VALUE AndAlso lstrExchangeId <> modUtility.m_UtilityInstance.GetExchangeId(General.EX_USE) Then
-                    If lstrMarketId = General.MKT_CURRENCY_VALUE Then
+                    If lstrMarketId = General.MKT_CURRENCY_VALUE AndAlso lstrExchangeId <> General.EX_MCX_VALUE AndAlso lstrExchangeId <> General.EX_DGCX_VALUE Then
                         CType(GetRetentionCombo(), ComboBox).Items.Add(General.GOOD_TILL_CANCEL)
                     End If
                 End If

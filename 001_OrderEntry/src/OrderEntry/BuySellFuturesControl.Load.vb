@@ -359,10 +359,10 @@ Partial Public Class BuySellFuturesControl
                 Else
 
 
-                    ' AndAlso binds tighter than OrElse here. The order price is copied when it is
+                    ' The numeric check covers both comparisons. The order price is copied when it is
                     ' numeric and positive, or when it is negative and the flag is N. A zero price
                     ' is never copied in this branch.
-                    If ((IsNumeric(PlusOrderEntryData.Price)) AndAlso CDbl(PlusOrderEntryData.Price) > 0 OrElse ((CDbl(PlusOrderEntryData.Price) < 0) AndAlso (PlusOrderEntryData.ContractInfo IsNot Nothing AndAlso PlusOrderEntryData.ContractInfo.NegativeFlag = Constants.General.N))) Then
+                    If ((IsNumeric(PlusOrderEntryData.Price)) AndAlso (CDbl(PlusOrderEntryData.Price) > 0 OrElse ((CDbl(PlusOrderEntryData.Price) < 0) AndAlso (PlusOrderEntryData.ContractInfo IsNot Nothing AndAlso PlusOrderEntryData.ContractInfo.NegativeFlag = Constants.General.N)))) Then
                         tbPrice.Text = PlusOrderEntryData.Price
                     End If
                 End If
@@ -371,6 +371,7 @@ Partial Public Class BuySellFuturesControl
                     tbProtection.Text = BuySellControlBase.NSE_PRICE
                     tbProtection.Enabled = False
                 Else
+                    tbProtection.Enabled = (Not IsNumeric(tbPrice.Text) OrElse CDbl(tbPrice.Text) = 0)
                     If PlusOrderEntryData.ContractInfo IsNot Nothing AndAlso Not String.IsNullOrWhiteSpace(PlusOrderEntryData.ContractInfo.defaultProtPer) AndAlso IsNumeric(PlusOrderEntryData.ContractInfo.defaultProtPer) AndAlso Decimal.Compare(PlusOrderEntryData.ContractInfo.defaultProtPer, Decimal.Zero) <> 0 Then
                         If PlusOrderEntryData.ContractInfo.IsDefaultOrdSettings Then
                             ' With flag N, the contract default protection is not applied, and
@@ -594,9 +595,9 @@ Partial Public Class BuySellFuturesControl
             Else
 
 
-                ' AndAlso binds tighter than OrElse. A positive price is copied, a negative one
+                ' The numeric check covers both comparisons. A positive price is copied, a negative one
                 ' only with flag N, and zero never.
-                If ((IsNumeric(PlusOrderEntryData.Price)) AndAlso CDbl(PlusOrderEntryData.Price) > 0 OrElse ((CDbl(PlusOrderEntryData.Price) < 0) AndAlso (PlusOrderEntryData.ContractInfo IsNot Nothing AndAlso PlusOrderEntryData.ContractInfo.NegativeFlag = Constants.General.N))) Then
+                If ((IsNumeric(PlusOrderEntryData.Price)) AndAlso (CDbl(PlusOrderEntryData.Price) > 0 OrElse ((CDbl(PlusOrderEntryData.Price) < 0) AndAlso (PlusOrderEntryData.ContractInfo IsNot Nothing AndAlso PlusOrderEntryData.ContractInfo.NegativeFlag = Constants.General.N)))) Then
                     tbPrice.Text = PlusOrderEntryData.Price
                 End If
             End If

@@ -155,8 +155,9 @@ Namespace OrderEntry
                         ' only from interactive mode combined with a back office id equal to
                         ' PRO_TRADER_ID.
                         If pstrArray.Length > EXCEL_ENTER_ORDER_COLUMN_INDEXES.PRO_CLIENT Then
-                            If pstrArray.Length <= EXCEL_ENTER_ORDER_COLUMN_INDEXES.PRO_CLIENT AndAlso String.IsNullOrEmpty(pstrArray(EXCEL_ENTER_ORDER_COLUMN_INDEXES.PRO_CLIENT)) Then
+                            If String.IsNullOrEmpty(pstrArray(EXCEL_ENTER_ORDER_COLUMN_INDEXES.PRO_CLIENT)) Then
                                 OrderMessageBoardRef.AddMessageToMessageBoard(EXCEL_ERROR_PRO_INVALID)
+                                Return
                             Else
                                 ' A pro order is accepted only when the back office id equals the
                                 ' logged-in user's login id. Otherwise a message is posted and the
@@ -445,7 +446,7 @@ Namespace OrderEntry
                             RemoveHandler objCashOrderEntry.OrderSent, AddressOf OrderSent
                             AddHandler objCashOrderEntry.OrderSent, AddressOf OrderSent
                             ' SetEquityData assigns OrderRetentionStatus twice, and the later
-                            ' value, strOrderRetentionStatus, wins.
+                            ' value, strOrderRetentionStatus, wins when it is set.
                             SetEquityData(objCashOrderEntry, CType(objOrderInfo, CashOrderInfo).Price)
                             objCashOrderEntry.ExcelFlag = EXCEL_ORDER_ENTRY_FROM_VOICE_ONLY
                             intModifiedOrderArrayListIterator.Add(objCashOrderEntry)
@@ -521,13 +522,13 @@ Namespace OrderEntry
             If oscriptCache IsNot Nothing AndAlso plngToken > 0 Then
                 If oscriptCache.ContainsKey(plngToken & TOKEN_MKTEXCHKEY_SEPERATOR & pintExchangeId & TOKEN_MKTEXCHKEY_SEPERATOR & pintMarketId) Then
                     oscript = oscriptCache(plngToken & TOKEN_MKTEXCHKEY_SEPERATOR & pintExchangeId & TOKEN_MKTEXCHKEY_SEPERATOR & pintMarketId)
+                End If
+                If oscript Is Nothing Then
+                    oscript = CDSEQMasterCollection.GetScript(pintExchangeId, plngToken, pintMarketId)
                     If oscript Is Nothing Then
-                        oscript = CDSEQMasterCollection.GetScript(pintExchangeId, plngToken, pintMarketId)
-                        If oscript Is Nothing Then
-                            oscript = CDSEQMasterCollection.GetScript(pintExchangeId, pintMarketId, pstrSymbol, pstrInstrumentName, pstrExpiryDate, pstrStrikePrice, pstrOptionType, pstrSeries)
-                        End If
-                        oscriptCache.Add(plngToken & TOKEN_MKTEXCHKEY_SEPERATOR & pintExchangeId & TOKEN_MKTEXCHKEY_SEPERATOR & pintMarketId, oscript)
+                        oscript = CDSEQMasterCollection.GetScript(pintExchangeId, pintMarketId, pstrSymbol, pstrInstrumentName, pstrExpiryDate, pstrStrikePrice, pstrOptionType, pstrSeries)
                     End If
+                    oscriptCache(plngToken & TOKEN_MKTEXCHKEY_SEPERATOR & pintExchangeId & TOKEN_MKTEXCHKEY_SEPERATOR & pintMarketId) = oscript
                 End If
             Else
                 oscript = CDSEQMasterCollection.GetScript(pintExchangeId, plngToken, pintMarketId)
@@ -613,7 +614,9 @@ Namespace OrderEntry
             pobjCashOrderEntry.ImmediateOrCancel = blnImmediateCancel
             pobjCashOrderEntry.OrderType = ORDER_TYPE_RL
             pobjCashOrderEntry.BookType = ORDER_TYPE_RL
-            pobjCashOrderEntry.OrderRetentionStatus = strOrderRetentionStatus
+            If strOrderRetentionStatus IsNot Nothing Then
+                pobjCashOrderEntry.OrderRetentionStatus = strOrderRetentionStatus
+            End If
             pobjCashOrderEntry.ProClientIndicator = blnProclientIndicator
             ' Only Mode 2 carries the modify transcode and the original order's identifiers.
             If pobjCashOrderEntry.Mode = 2 Then

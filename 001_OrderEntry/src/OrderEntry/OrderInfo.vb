@@ -612,6 +612,7 @@ Namespace OrderEntry
                 Dim lobjfrmLockTerminal As New frmLockTerminal
                 lobjfrmLockTerminal.TransactionPwdValidation = True
                 lobjfrmLockTerminal.ShowDialog()
+                lobjfrmLockTerminal.Dispose()
                 lobjfrmLockTerminal = Nothing
             End If
             ' The password is checked again after the dialog closes. The result is True only if a

@@ -17,6 +17,8 @@ Public Class OrderSlicingStrategy
     Private dblDuration As Double
     Private blnStopStrategy As Boolean
     Private blnSuspendStrategy As Boolean
+    Private blnSuspending As Boolean
+    Private mobjSuspendSync As Object = New Object()
     Private mintPoolFrequency As Integer = 50
     Private mstrToken_Key As String
 #End Region
@@ -260,8 +262,7 @@ Public Class OrderSlicingStrategy
     ''' </summary>
     Public Sub ResumeThread()
         Try
-            blnSuspendStrategy = False
-            thrStrategy.Resume()
+            WakeSuspendingThread(thrStrategy)
         Catch ex As Exception
             Logger.WriteLog(ResumeFailed + ex.Message)
         End Try
@@ -297,6 +298,7 @@ Public Class OrderSlicingStrategy
     Public Sub StopThread()
         Try
             blnStopStrategy = True
+            WakeSuspendingThread(thrStrategy)
         Catch ex As Exception
 
         End Try
@@ -387,7 +389,13 @@ Public Class OrderSlicingStrategy
             If Not thrStrategy Is Nothing Then
                 ' This is the strategy thread suspending itself; nothing after this line runs
                 ' until Resume.
-                thrStrategy.Suspend()
+                Dim blnSuspendNow As Boolean
+                SyncLock mobjSuspendSync
+                    blnSuspendNow = blnSuspendStrategy
+                    blnSuspending = blnSuspendNow
+                End SyncLock
+                If blnSuspendNow Then thrStrategy.Suspend()
+                pblnCheck = Not blnStopStrategy
             Else
                 pblnCheck = False
             End If
@@ -412,6 +420,21 @@ Public Class OrderSlicingStrategy
         End If
         Return pblnCheck
     End Function
+
+    Private Sub WakeSuspendingThread(ByVal pthrStrategy As Thread)
+        Dim blnWake As Boolean
+        SyncLock mobjSuspendSync
+            blnSuspendStrategy = False
+            blnWake = blnSuspending
+            blnSuspending = False
+        End SyncLock
+        If blnWake AndAlso Not pthrStrategy Is Nothing Then
+            While (pthrStrategy.ThreadState And Threading.ThreadState.Suspended) <> Threading.ThreadState.Suspended
+                Thread.Sleep(0)
+            End While
+            pthrStrategy.Resume()
+        End If
+    End Sub
 #Region "Loop Entries"
     Private Sub LoopEntries(ByRef pstrValidationMessage As String, ByVal pblnCheckEntry As Boolean, ByRef pblnCheckOnlyForAmendment As Boolean)
     End Sub
@@ -449,12 +472,16 @@ Public Class OrderSlicingStrategy
     Private Sub SaveEntry(ByVal pstrBuySellIndicator As String)
         ' The last traded price is fetched only while the cached value is 0. A failed fetch leaves
         ' it at 0, and the next call tries again.
-        If mdblLTP = 0 Then
-            mdblLTP = LoadLastTradedPrice()
+        Dim dblLTP As Double = LTP
+        If dblLTP = 0 Then
+            dblLTP = LoadLastTradedPrice()
+            SyncLock mobjLTPSync
+                If mdblLTP = 0 Then mdblLTP = dblLTP Else dblLTP = mdblLTP
+            End SyncLock
         End If
         Dim objOrder As OrderEntry.OrderInfo, objEn As IEnumerator
         ' With no usable price, no order is repriced and the orders keep their previous prices.
-        If mdblLTP > 0 Then
+        If dblLTP > 0 Then
             With objGroupOrderEntry
                 objEn = .GetEnumerator
                 While objEn.MoveNext
@@ -462,10 +489,10 @@ Public Class OrderSlicingStrategy
                     If objOrder.BuySellIndicator = pstrBuySellIndicator AndAlso pstrBuySellIndicator = Constants.General.BUY Then
                         ' CStr formats with the current culture, so the decimal separator in the
                         ' price string follows the machine settings.
-                        objOrder.Price = CStr(mdblLTP - mdblPriceDifference)
+                        objOrder.Price = CStr(dblLTP - mdblPriceDifference)
                         Exit While
                     ElseIf objOrder.BuySellIndicator = pstrBuySellIndicator AndAlso pstrBuySellIndicator = Constants.General.SELL Then
-                        objOrder.Price = CStr(mdblLTP)
+                        objOrder.Price = CStr(dblLTP)
                         Exit While
                     End If
                 End While

@@ -28,6 +28,8 @@ Public Class Strategy
     Private dblDuration As Double
     Private blnEndThread As Boolean
     Private blnSuspend As Boolean
+    Private blnSuspending As Boolean
+    Private objSuspendSync As New Object
     ''' <summary>
     ''' Milliseconds CheckThreadState sleeps between rounds.
     ''' </summary>
@@ -349,13 +351,12 @@ Public Class Strategy
     End Sub
 
     ''' <summary>
-    ''' Thread.Resume throws if the thread is not suspended. That exception is logged, not passed
-    ''' on.
+    ''' The thread is resumed only once it has suspended itself; one that has not seen the flag yet
+    ''' runs on. An exception is logged, not passed on.
     ''' </summary>
     Public Sub ResumeThread()
         Try
-            blnSuspend = False
-            objThread.Resume()
+            WakeSuspendingThread(objThread)
         Catch ex As Exception
             Logger.WriteLog(StrategyMessages.Message05 & ex.Message)
         End Try
@@ -393,6 +394,7 @@ Public Class Strategy
     Public Sub StopThread()
         Try
             blnEndThread = True
+            WakeSuspendingThread(objThread)
         Catch
 
         End Try
@@ -459,7 +461,7 @@ Public Class Strategy
 
     ''' <summary>
     ''' Returns False to end the Run loop. It runs on the strategy thread, so Suspend blocks right
-    ''' here until ResumeThread. Otherwise it sleeps intPoolFrequency ms between rounds; the default
+    ''' here until ResumeThread or StopThread. Otherwise it sleeps intPoolFrequency ms between rounds; the default
     ''' 50 ms allows at most 20 rounds a second, plus the time spent placing orders.
     ''' </summary>
     Private Function CheckThreadState() As Boolean
@@ -467,7 +469,13 @@ Public Class Strategy
 
         If blnSuspend Then
             If Not objThread Is Nothing Then
-                objThread.Suspend()
+                Dim blnSuspendNow As Boolean
+                SyncLock objSuspendSync
+                    blnSuspendNow = blnSuspend
+                    blnSuspending = blnSuspendNow
+                End SyncLock
+                If blnSuspendNow Then objThread.Suspend()
+                blnJobSuccess = Not blnEndThread
             Else
                 blnJobSuccess = False
             End If
@@ -492,6 +500,21 @@ Public Class Strategy
         End If
         Return blnJobSuccess
     End Function
+
+    Private Sub WakeSuspendingThread(ByVal pobjThread As Thread)
+        Dim blnWake As Boolean
+        SyncLock objSuspendSync
+            blnSuspend = False
+            blnWake = blnSuspending
+            blnSuspending = False
+        End SyncLock
+        If blnWake AndAlso Not pobjThread Is Nothing Then
+            While (pobjThread.ThreadState And Threading.ThreadState.Suspended) <> Threading.ThreadState.Suspended
+                Thread.Sleep(0)
+            End While
+            pobjThread.Resume()
+        End If
+    End Sub
 
     ''' <summary>
     ''' One round is a buy leg and then a sell leg. pblnCheckRounds is True only in the counted

@@ -396,11 +396,11 @@ Public Class ScripAddMultiLeggedDummy
                 End If
             Next
             RaiseEvent ValidationFinished()
-            If CType(mobjScriptAddControlCollection.Item(0), ScriptAddControl).Market = MKT_EQUITY Then
-                CType(mobjScriptAddControlCollection.Item(0), ScriptAddControl).pEquityCombo.SetFocusToSymbol()
+            If CType(mobjScriptAddControlCollection.Item(mintMarketWatchId.ToString & cLMN & "0"), ScriptAddControl).Market = MKT_EQUITY Then
+                CType(mobjScriptAddControlCollection.Item(mintMarketWatchId.ToString & cLMN & "0"), ScriptAddControl).pEquityCombo.SetFocusToSymbol()
             Else
-                CType(mobjScriptAddControlCollection.Item(0), ScriptAddControl).pComboBoxS.SelectFirstInstrumentName()
-                CType(mobjScriptAddControlCollection.Item(0), ScriptAddControl).pComboBoxS.SetFocusToSymbol()
+                CType(mobjScriptAddControlCollection.Item(mintMarketWatchId.ToString & cLMN & "0"), ScriptAddControl).pComboBoxS.SelectFirstInstrumentName()
+                CType(mobjScriptAddControlCollection.Item(mintMarketWatchId.ToString & cLMN & "0"), ScriptAddControl).pComboBoxS.SetFocusToSymbol()
             End If
 
         End If
@@ -486,7 +486,7 @@ Public Class ScripAddMultiLeggedDummy
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function GetSeries(ByVal pintLegId As Integer) As String
-        Dim objScriptAddControl As ScriptAddControl = mobjScriptAddControlCollection(pintLegId)
+        Dim objScriptAddControl As ScriptAddControl = mobjScriptAddControlCollection(mintMarketWatchId.ToString & cLMN & pintLegId.ToString)
         Return objScriptAddControl.Series
 
     End Function
@@ -509,7 +509,7 @@ Public Class ScripAddMultiLeggedDummy
     ''' <remarks></remarks>
 
     Public Function GetSymbol(ByVal pintLegId As Integer) As String
-        Dim objScriptAddControl As ScriptAddControl = mobjScriptAddControlCollection(pintLegId)
+        Dim objScriptAddControl As ScriptAddControl = mobjScriptAddControlCollection(mintMarketWatchId.ToString & cLMN & pintLegId.ToString)
         Return objScriptAddControl.Symbol
 
     End Function
@@ -520,7 +520,7 @@ Public Class ScripAddMultiLeggedDummy
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function GetInstrumentName(ByVal pintLegId As Integer) As String
-        Dim objScriptAddControl As ScriptAddControl = mobjScriptAddControlCollection(pintLegId)
+        Dim objScriptAddControl As ScriptAddControl = mobjScriptAddControlCollection(mintMarketWatchId.ToString & cLMN & pintLegId.ToString)
         Return objScriptAddControl.InstrumentName
 
     End Function
@@ -531,7 +531,7 @@ Public Class ScripAddMultiLeggedDummy
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function GetExipiryDate(ByVal pintLegId As Integer) As String
-        Dim objScriptAddControl As ScriptAddControl = mobjScriptAddControlCollection(pintLegId)
+        Dim objScriptAddControl As ScriptAddControl = mobjScriptAddControlCollection(mintMarketWatchId.ToString & cLMN & pintLegId.ToString)
         Return objScriptAddControl.ExipiryDate
     End Function
     ''' <summary>
@@ -541,7 +541,7 @@ Public Class ScripAddMultiLeggedDummy
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function GetStrikePrice(ByVal pintLegId As Integer) As String
-        Dim objScriptAddControl As ScriptAddControl = mobjScriptAddControlCollection(pintLegId)
+        Dim objScriptAddControl As ScriptAddControl = mobjScriptAddControlCollection(mintMarketWatchId.ToString & cLMN & pintLegId.ToString)
         Return objScriptAddControl.StrikePrice
     End Function
     ''' <summary>
@@ -641,7 +641,7 @@ Public Class ScripAddMultiLeggedDummy
     ''' </summary>
     ''' <remarks></remarks>
     Public Function SetData() As Boolean
-        gThrdObject = New Threading.Thread(AddressOf sendDataToTomcat)
+        gThrdObject = New Threading.Thread(AddressOf SendDataOnWorker)
         gThrdObject.Name = THREAD_NAME_ADD_ARBITRAGE_WATCH
         ' The worker thread is single-threaded apartment. It is shared through gThrdObject, so
         ' starting a second send overwrites the reference to the first.
@@ -649,6 +649,14 @@ Public Class ScripAddMultiLeggedDummy
         gThrdObject.Start()
         Return True
     End Function
+
+    Private Sub SendDataOnWorker()
+        Try
+            sendDataToTomcat()
+        Catch ex As Exception
+            RaiseEvent ErrorOccured(ERR_UNABLE_TO_SAVE_INSTRUMENT)
+        End Try
+    End Sub
 
     ''' <summary>
     ''' Returns the names of the data to be sent to Tomcat in Multi leg case 
@@ -746,6 +754,7 @@ Public Class ScripAddMultiLeggedDummy
             InstrumentName = objScriptAddControl.pComboBoxS.InstrumentName
             ExipiryDate = objScriptAddControl.pComboBoxS.ExpiryDate
             OptionType = objScriptAddControl.pComboBoxS.OptionType
+            StrikePrice = objScriptAddControl.StrikePrice
             ExipiryDate = objScriptAddControl.pComboBoxS.ExpiryDate
             Symbol = objScriptAddControl.pComboBoxS.Symbol
             objScriptAddControl.pEquityCombo.Series = String.Empty
@@ -795,10 +804,10 @@ Public Class ScripAddMultiLeggedDummy
     End Sub
 
     ''' <summary>
-    ''' Hiding the control clears every row's entries. MyBase is not called, so VisibleChanged
-    ''' subscribers are not notified.
+    ''' Hiding the control clears every row's entries.
     ''' </summary>
     Protected Overrides Sub OnVisibleChanged(ByVal e As System.EventArgs)
+        MyBase.OnVisibleChanged(e)
         If Visible = False Then
             ClearControls()
         Else

@@ -858,7 +858,7 @@ Public Class ScriptAddControl
 
         ' A new thread is made on each call, and the field is overwritten even while an earlier
         ' send is still running.
-        thdSendData = New Threading.Thread(AddressOf sendDataToTomcat)
+        thdSendData = New Threading.Thread(AddressOf SendDataOnWorker)
 
         thdSendData.Name = NAME_INSERT_DATA
 
@@ -867,6 +867,14 @@ Public Class ScriptAddControl
         Return True
 
     End Function
+
+    Private Sub SendDataOnWorker()
+        Try
+            sendDataToTomcat()
+        Catch ex As Exception
+            RaiseEvent ErrorOccured(ERR_ADDING_DATA)
+        End Try
+    End Sub
     Private Sub SetValuesToControls(ByVal pobjScript As ContractBase)
 
         If Not pobjScript Is Nothing Then

@@ -173,7 +173,7 @@ Public Class ScriptAddMultiLeggedControl
 
                 If Not Markets Is Nothing AndAlso Markets.Count > 0 AndAlso Markets(ctrlcount) <> "" AndAlso Markets(ctrlcount) <> 0 Then
                     If Markets(ctrlcount) = Constants.General.MKT_EQUITY_VALUE Then
-                        If Exchanges(ctrlcount) <> "" Then
+                        If Not Exchanges Is Nothing AndAlso Exchanges.Count > 0 AndAlso Exchanges(ctrlcount) <> "" Then
                             If GlobalVariables.IsFNOMarketSelected OrElse GlobalVariables.IsCDSMarketSelected Then
                             End If
                         End If
@@ -422,29 +422,43 @@ Public Class ScriptAddMultiLeggedControl
         lst.Insert(FieldNameIndex.Symbol, ctrlScriptAdd.Symbol.ToString)
         If Not ctrlScriptAdd.Series Is Nothing Then
             lst.Insert(FieldNameIndex.Series, ctrlScriptAdd.Series.ToString)
+        Else
+            lst.Insert(FieldNameIndex.Series, "")
         End If
         If Not ctrlScriptAdd.InstrumentName Is Nothing Then
             lst.Insert(FieldNameIndex.InstrumentName, ctrlScriptAdd.InstrumentName.ToString)
+        Else
+            lst.Insert(FieldNameIndex.InstrumentName, "")
         End If
         ' The conversion helpers are chosen by the globally selected market, not by this leg's
         ' market.
         If GlobalVariables.IsFNOMarketSelected OrElse GlobalVariables.IsCDSMarketSelected Then
             If Not ctrlScriptAdd.ExipiryDate Is Nothing Then
                 lst.Insert(FieldNameIndex.ExpiryDate, GlobalVariables.OBOContract.GetLongExpiryDateForScript(CInt(Me.mobjBussinessLogic.EMS.GetExchangeId(ctrlScriptAdd.Exchange.ToString)), ctrlScriptAdd.ExipiryDate.ToString, Me.mobjBussinessLogic.EMS.GetMarketId(ctrlScriptAdd.Market.ToString)))
+            Else
+                lst.Insert(FieldNameIndex.ExpiryDate, "")
             End If
             If Not ctrlScriptAdd.StrikePrice Is Nothing Then
                 lst.Insert(FieldNameIndex.StrikePrice, UtilitiesHelper.UtilityScritSql.GetActualStrikePrice(ctrlScriptAdd.StrikePrice.ToString, CInt(Me.mobjBussinessLogic.EMS.GetMarketId(ctrlScriptAdd.Market.ToString))))
+            Else
+                lst.Insert(FieldNameIndex.StrikePrice, "")
             End If
         Else
             If Not ctrlScriptAdd.ExipiryDate Is Nothing Then
                 lst.Insert(FieldNameIndex.ExpiryDate, Me.mobjBussinessLogic.ScriptDetails.GetLongExpiryDateForScript(CInt(Me.mobjBussinessLogic.EMS.GetExchangeId(ctrlScriptAdd.Exchange.ToString)), ctrlScriptAdd.ExipiryDate.ToString, Me.mobjBussinessLogic.EMS.GetMarketId(ctrlScriptAdd.Market.ToString)))
+            Else
+                lst.Insert(FieldNameIndex.ExpiryDate, "")
             End If
             If Not ctrlScriptAdd.StrikePrice Is Nothing Then
                 lst.Insert(FieldNameIndex.StrikePrice, UtilitiesHelper.UtilityScript.GetActualStrikePrice(ctrlScriptAdd.StrikePrice.ToString, CInt(Me.mobjBussinessLogic.EMS.GetMarketId(ctrlScriptAdd.Market.ToString))))
+            Else
+                lst.Insert(FieldNameIndex.StrikePrice, "")
             End If
         End If
         If Not ctrlScriptAdd.OptionType Is Nothing Then
             lst.Insert(FieldNameIndex.OptionType, ctrlScriptAdd.OptionType.ToString)
+        Else
+            lst.Insert(FieldNameIndex.OptionType, "")
         End If
 
         lst.Insert(FieldNameIndex.RowID, Me.mintRowNo.ToString)
@@ -477,6 +491,7 @@ Public Class ScriptAddMultiLeggedControl
     ''' Hiding the control clears every leg's selection.
     ''' </summary>
     Protected Overrides Sub OnVisibleChanged(ByVal e As System.EventArgs)
+        MyBase.OnVisibleChanged(e)
         If Not Me.Visible Then
             Me.ClearControls()
         Else

@@ -38,7 +38,7 @@ Public NotInheritable Class frmSplash
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub FormClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub FormClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Click, Panel1.Click, PictureBox1.Click, lblOnWeb.Click
         Me.Close()
     End Sub
 

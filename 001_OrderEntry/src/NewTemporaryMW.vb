@@ -83,7 +83,7 @@ Public Class NewTemporaryMW
                     If Me.CreateTemporaryMarketWatch(mobjDataReader, pstrMarketWatchName) AndAlso Not pblnOnlyCreateNSaveMW Then
 
                         If pblnMultiLegMW Then
-
+                            Dim blnCommitted As Boolean = False
                             Try
 
                                 mfrmMultiLegMW = New frmMultiLegMW()
@@ -101,6 +101,7 @@ Public Class NewTemporaryMW
                                 Me.mfrmMultiLegMW.LoadMultiLegMW(Me.mintMarketWatchId)
 
                                 mobjCommand.Transaction.Commit()
+                                blnCommitted = True
 
                                 If pstrMarketWatchType = a.fn.퀰퀺() Then
                                     Me.mfrmMultiLegMW.AddSearchedScrips(e, Nothing, False)
@@ -116,7 +117,10 @@ Public Class NewTemporaryMW
                             Catch ex As Exception
                                 ' A failure before the commit discards the new watch and its
                                 ' fields.
-                                Me.mobjCommand.Transaction.Rollback()
+                                Logger.WriteLog(ex.Message)
+                                If Not blnCommitted Then
+                                    Me.mobjCommand.Transaction.Rollback()
+                                End If
                             End Try
 
                         Else

@@ -87,6 +87,7 @@ Public Class TemporaryMW
                     ' to just save it.
                     If CreateMarketWatch(mobjReader, pstrMarketWatchName) AndAlso Not pblnOnlyCreateNSaveMW Then
                         If pblnMultiLegMW Then
+                            Dim blnCommitted As Boolean = False
                             Try
                                 mobjMultiLegMW = New frmMultiLegMW_1()
                                 mobjMultiLegMW.MyText = pstrMarketWatchName
@@ -101,6 +102,7 @@ Public Class TemporaryMW
                                 ' scrips are added, so an exception in Show, the colour refresh or
                                 ' the load reaches the Rollback below.
                                 mobjCommand.Transaction.Commit()
+                                blnCommitted = True
 
                                 ' An empty type goes to the option chain; any other type adds the
                                 ' searched scrips.
@@ -114,7 +116,11 @@ Public Class TemporaryMW
                                 mobjMultiLegMW.ForceRefresh()
                                 mobjMultiLegMW.Activate()
                             Catch ex As Exception
-                                mobjCommand.Transaction.Rollback()
+                                Logger.WriteLog("" & ex.Message)
+                                If Not blnCommitted Then
+                                    mobjCommand.Transaction.Rollback()
+                                End If
+                                CommonDialog.MyMessage.Show("", General.g_strApplicationTitle, "", CommonDialog.CustomDialogIcons.Warning)
                             End Try
                         Else
                             mobjCommand.Transaction.Commit()

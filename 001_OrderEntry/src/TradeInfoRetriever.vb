@@ -258,8 +258,8 @@ Public Class TradeInfoRetriever
 
                 ' The array holds 80 entries. Index 0 stays Nothing and column k-1 goes to index
                 ' k, so GetFieldValue(12) returns column 11. GetString needs each of the first 79
-                ' columns to be non-null text; otherwise the Catch is reached with the array only
-                ' partly filled.
+                ' columns to be non-null text; otherwise the Catch is reached, the error is logged
+                ' and the fields are cleared.
                 marrOrderFields = New String(MAX_ORDER_FIELD) {}
 
                 For iIndex As Integer = INT_ONE To MAX_ORDER_FIELD Step INT_ONE
@@ -287,6 +287,8 @@ Public Class TradeInfoRetriever
             End If
 
         Catch ex As Exception
+            Logger.WriteLog("Error while reading order details" + ex.Message + Constants.General.HYPHENSEPARATOR + ex.StackTrace)
+            marrOrderFields = Nothing
             ''After Raising the exception we are closing the reader so that the command can be called again
             If objReader IsNot Nothing AndAlso Not objReader.IsClosed Then
                 While objReader.Read

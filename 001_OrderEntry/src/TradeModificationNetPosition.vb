@@ -86,8 +86,14 @@ Public Class frmTradeModificationNetPosition
         End If
 
         Dim objModifiedtrade As PartialTradeModification = New PartialTradeModification
-        ' CInt throws if the text is not numeric or is outside the Integer range.
-        objModifiedtrade.ModifiedQty = CInt(txtQty.Text)
+        ' Text that is not numeric or is outside the Integer range is reported as 0, like an empty quantity.
+        Dim lintModifiedQty As Integer = 0
+        Try
+            lintModifiedQty = CInt(txtQty.Text)
+        Catch ex As InvalidCastException
+        Catch ex As OverflowException
+        End Try
+        objModifiedtrade.ModifiedQty = lintModifiedQty
         objModifiedtrade.BuySellIndicator = lintBuySellIndicator
         objModifiedtrade.IntrdayDeliver = mCharIntradayDeliveryFlag
         ' Raised on every close, including Cancel and Escape, so subscribers must check for -1.

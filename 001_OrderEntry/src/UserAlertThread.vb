@@ -141,7 +141,7 @@ Public Class UserAlertThread
 
                                     If Not String.IsNullOrWhiteSpace(objUserAlertDetail.ArbitragePrice1) AndAlso CDec(objUserAlertDetail.ArbitragePrice1) <> 0 AndAlso _
                                         Not String.IsNullOrWhiteSpace(objUserAlertDetail.ArbitragePrice2) AndAlso CDec(objUserAlertDetail.ArbitragePrice2) <> 0 Then
-                                        CheckWithDetailObject(8, objUserAlertDetail, objUserAlertDetail.ArbitragePrice1 - objUserAlertDetail.ArbitragePrice2)
+                                        CheckWithDetailObject(8, objUserAlertDetail, CLng((objUserAlertDetail.ArbitragePrice1 - objUserAlertDetail.ArbitragePrice2) * intAlertValue))
                                     End If
 
                                 End If
@@ -158,8 +158,8 @@ Public Class UserAlertThread
                                         Not String.IsNullOrWhiteSpace(objUserAlertDetail.ArbitragePrice2) AndAlso CDec(objUserAlertDetail.ArbitragePrice2) <> 0 Then
                                         ' The percentage is taken against ArbitragePrice1. For
                                         ' example, (105 - 100) / 105 * 100 = 4.76. The parameter
-                                        ' is a Long, so 4.76 becomes 5 before scaling.
-                                        CheckWithDetailObject(8, objUserAlertDetail, ((objUserAlertDetail.ArbitragePrice1 - objUserAlertDetail.ArbitragePrice2) / objUserAlertDetail.ArbitragePrice1) * 100)
+                                        ' is scaled before it is passed, so 4.76 becomes 47600.
+                                        CheckWithDetailObject(8, objUserAlertDetail, CLng(Math.Round(((objUserAlertDetail.ArbitragePrice1 - objUserAlertDetail.ArbitragePrice2) / objUserAlertDetail.ArbitragePrice1) * 100 * intAlertValue)))
                                     End If
 
                                 End If
@@ -178,7 +178,7 @@ Public Class UserAlertThread
 
                                     If Not String.IsNullOrWhiteSpace(objUserAlertDetail.ArbitragePrice1) AndAlso CDec(objUserAlertDetail.ArbitragePrice1) <> 0 AndAlso _
                                         Not String.IsNullOrWhiteSpace(objUserAlertDetail.ArbitragePrice2) AndAlso CDec(objUserAlertDetail.ArbitragePrice2) <> 0 Then
-                                        CheckWithDetailObject(8, objUserAlertDetail, objUserAlertDetail.ArbitragePrice1 - objUserAlertDetail.ArbitragePrice2)
+                                        CheckWithDetailObject(8, objUserAlertDetail, CLng((objUserAlertDetail.ArbitragePrice1 - objUserAlertDetail.ArbitragePrice2) * intAlertValue))
                                     End If
 
                                 End If
@@ -193,7 +193,7 @@ Public Class UserAlertThread
 
                                     If Not String.IsNullOrWhiteSpace(objUserAlertDetail.ArbitragePrice1) AndAlso CDec(objUserAlertDetail.ArbitragePrice1) <> 0 AndAlso _
                                         Not String.IsNullOrWhiteSpace(objUserAlertDetail.ArbitragePrice2) AndAlso CDec(objUserAlertDetail.ArbitragePrice2) <> 0 Then
-                                        CheckWithDetailObject(8, objUserAlertDetail, ((objUserAlertDetail.ArbitragePrice1 - objUserAlertDetail.ArbitragePrice2) / objUserAlertDetail.ArbitragePrice1) * 100)
+                                        CheckWithDetailObject(8, objUserAlertDetail, CLng(Math.Round(((objUserAlertDetail.ArbitragePrice1 - objUserAlertDetail.ArbitragePrice2) / objUserAlertDetail.ArbitragePrice1) * 100 * intAlertValue)))
                                     End If
 
                                 End If
@@ -215,14 +215,14 @@ Public Class UserAlertThread
                         ElseIf objUserAlertDetail.PriceType = UserAlertDetailBean.PRICETYPE_INDEXCHANGE_PERCENTAGE_VALUE Then
                             Dim strDenominator As String
                             If Not String.IsNullOrWhiteSpace(mobjRecord.getField(0, 2)) AndAlso mobjRecord.getField(0, 2).Trim.Length > 0 AndAlso Not String.IsNullOrWhiteSpace(mobjRecord.getField(0, 3)) AndAlso mobjRecord.getField(0, 3).Trim.Length > 0 Then
-                                ' The percentage is field 3 divided by the sum of fields 3 and 2.
-                                ' For example, 100 / (100 + 1100) * 100 = 8.33. A zero sum throws,
-                                ' and the error is logged by the Catch below.
-                                strDenominator = CDec(mobjRecord.getField(0, 3) / (CDec(mobjRecord.getField(0, 3)) + CDec(mobjRecord.getField(0, 2)))) * 100
+                                ' The percentage is field 3 divided by field 2 minus field 3.
+                                ' For example, 100 / (1100 - 100) * 100 = 10. A zero difference
+                                ' throws, and the error is logged by the Catch below.
+                                strDenominator = CDec(mobjRecord.getField(0, 3) / (CDec(mobjRecord.getField(0, 2)) - CDec(mobjRecord.getField(0, 3)))) * 100
 
                                 ' This value is already multiplied by intAlertValue. It goes in as
-                                ' the precomputed argument and is multiplied again, so 8.33
-                                ' reaches the comparison as 833000000.
+                                ' the precomputed argument and is used as given, so 10
+                                ' reaches the comparison as 100000.
                                 CheckWithDetailObject(3, objUserAlertDetail, CLng(UtilityValidateChar.GetExactPrecisionWithoutRounding(strDenominator, 2) * intAlertValue))
 
                             End If
@@ -239,11 +239,10 @@ Public Class UserAlertThread
 
     End Sub
     ''' <summary>
-    ''' A pintArbitragePrice of -1 means no precomputed value was given, and the field at
-    ''' controlIndex is read instead. A computed spread of exactly -1 is therefore read from the
-    ''' field as well.
+    ''' A pintArbitragePrice of Long.MinValue means no precomputed value was given, and the field at
+    ''' controlIndex is read instead. A precomputed value is already multiplied by intAlertValue.
     ''' </summary>
-    Private Sub CheckWithDetailObject(ByVal controlIndex As Integer, ByVal pobjUserAlertDetail As UserAlertDetails, Optional ByVal pintArbitragePrice As Long = -1, Optional ByVal pblnAllowExchangeInstruemtType As Boolean = False)
+    Private Sub CheckWithDetailObject(ByVal controlIndex As Integer, ByVal pobjUserAlertDetail As UserAlertDetails, Optional ByVal pintArbitragePrice As Long = Long.MinValue, Optional ByVal pblnAllowExchangeInstruemtType As Boolean = False)
         Try
             Dim lngControlValue As Long
             Dim strExchange = mobjRecord.getField(0, 2)
@@ -254,10 +253,10 @@ Public Class UserAlertThread
                 ' basis for these exchanges.
                 lngControlValue = CLng(mobjRecord.getField(0, controlIndex).Trim())
             Else
-                If pintArbitragePrice = -1 Then
+                If pintArbitragePrice = Long.MinValue Then
                     lngControlValue = Math.Round(CDbl(mobjRecord.getField(0, controlIndex)) * intAlertValue)
                 Else
-                    lngControlValue = (pintArbitragePrice) * intAlertValue
+                    lngControlValue = pintArbitragePrice
                 End If
             End If
 

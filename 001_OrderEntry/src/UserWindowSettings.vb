@@ -273,6 +273,7 @@ Public Class UserWindowSettings
             End If
 
             If Not (pobjCommand Is Nothing) Then
+                pobjCommand.Dispose()
                 pobjCommand = Nothing
             End If
 
@@ -357,6 +358,7 @@ Public Class UserWindowSettings
             End If
 
             If Not (pobjCommand Is Nothing) Then
+                pobjCommand.Dispose()
                 pobjCommand = Nothing
             End If
 
@@ -372,7 +374,7 @@ Public Class UserWindowSettings
     Public Shared Sub SaveWindowsLocationAndSize(ByRef pobjConnection As Finisar.SQLite.SQLiteConnection, ByRef pobjWindowLocationAndSize As System.Collections.Hashtable, Optional ByVal pblnCalledForAllForms As Boolean = False)
 
         Dim pstrQuery As String
-        Dim pobjCommand As Finisar.SQLite.SQLiteCommand
+        Dim pobjCommand As Finisar.SQLite.SQLiteCommand = Nothing
 
         Try
 
@@ -442,6 +444,11 @@ Public Class UserWindowSettings
                         Catch ex As Exception
 
                             Logger.WriteLog("UserWindowSettings:SaveWindowsLocationAndSize:Foreach:" & ex.Message)
+
+                        Finally
+
+                            If Not (pobjCommand Is Nothing) Then pobjCommand.Dispose()
+                            pobjCommand = Nothing
 
                         End Try
 

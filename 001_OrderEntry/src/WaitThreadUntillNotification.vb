@@ -15,7 +15,7 @@ Public Class WaitThreadUntillNotification
         mobjThread.Priority = pobjPriority
         mobjThread.Name = pstrThreadName
         If pobjParameter IsNot Nothing Then
-            mobjThread.Start(pobjParameter)
+            mobjThread.Start()
         Else
             mobjThread.Start()
         End If
@@ -113,6 +113,9 @@ Public Class WaitThreadUntillNotification
             Catch ex As Exception
             Finally
                 mobjThread = Nothing
+                If mobjSleepManualControlResetEvent IsNot Nothing Then
+                    mobjSleepManualControlResetEvent.Close()
+                End If
                 mobjSleepManualControlResetEvent = Nothing
             End Try
         End SyncLock

@@ -213,7 +213,7 @@ Namespace 큕
                     TypeOf targetControl Is TabControl Or TypeOf targetControl Is cmpTabPage Then
                     For counter As Integer = 0 To targetControl.Controls.Count - 1
                         If TypeOf targetControl.Controls(counter) Is Label Or TypeOf targetControl.Controls(counter) Is Button Or TypeOf targetControl.Controls(counter) Is cmpButton Then
-                            If Not targetControl.Text.Contains(StringConstants.SPREADS) Or Not targetControl.Text.Contains(StringConstants.ARBITRAGE) Or Not targetControl.Text.Contains(StringConstants.STRATEGY) Or Not targetControl.Text.Contains(StringConstants.PAIRTRADE) Then
+                            If Not targetControl.Text.Contains(StringConstants.SPREADS) AndAlso Not targetControl.Text.Contains(StringConstants.ARBITRAGE) AndAlso Not targetControl.Text.Contains(StringConstants.STRATEGY) AndAlso Not targetControl.Text.Contains(StringConstants.PAIRTRADE) Then
                                 targetControl.Controls(counter).Font = New System.Drawing.Font(SingleConstants.ARIALROUNDED, Convert.ToSingle(decFontSize), System.Drawing.FontStyle.Regular)
                             End If
                         ElseIf targetControl.Controls(counter).Name.Contains(StringConstants.L1L2) Then

@@ -225,6 +225,7 @@ Namespace 큕
             ''' place.
             ''' </summary>
             Public Overrides Function ToString() As String
+                큋퀤.Length = 0
                 큋퀤.Append(Me.큕())
                 큋퀤.Append(fn.큄())
                 큋퀤.Append(Me.퀫())
@@ -282,7 +283,7 @@ Namespace 큕
                 큋퀤.Append(Field20)
                 큋퀤.Append(fn.큄())
                 큋퀤.Append(gobjSessionLoginDetails.LoginKeyValue)
-                ' Returns the whole buffer, including anything appended to it before this call.
+                ' Returns the whole buffer, which holds only what this call appended.
                 Return 큋퀤.ToString()
             End Function
         End Class

@@ -416,7 +416,7 @@ Partial Module modMDI
     ''' <summary>
     ''' Reports pending mouse or keyboard messages only for the calling thread's queue.
     ''' </summary>
-    Public Declare Function GetInputState Lib "user32" () As Long
+    Public Declare Function GetInputState Lib "user32" () As Integer
     ''' <summary>
     ''' Private, so only modMDI can call it; SetFocus works only for windows attached to the calling
     ''' thread's message queue and returns the handle that had focus before.

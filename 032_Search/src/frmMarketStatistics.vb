@@ -53,7 +53,7 @@ Public Class frmMarketStatistics
     End Sub
 
 #Region "Properties"
-    Public Declare Function GetInputState Lib "user32" () As Long
+    Public Declare Function GetInputState Lib "user32" () As Integer
 
     <DllImport("user32.dll", EntryPoint:="SendMessageW")> _
     Private Shared Function APISendMessage(ByVal hWnd As IntPtr, ByVal msg As UInt32, ByVal wParam As Int32, ByVal lParam As Int32) As Integer

@@ -116,7 +116,7 @@ Partial Public Class frmSearchContracts
     ''' Win32 GetInputState reports whether mouse or keyboard messages are waiting in the calling
     ''' thread's queue.
     ''' </summary>
-    Declare Function GetInputState Lib "user32" () As Long
+    Declare Function GetInputState Lib "user32" () As Integer
     ''' <summary>
     ''' SendMessageW is the Unicode entry point. It is synchronous and returns only after the target
     ''' window's procedure has handled the message.

@@ -358,7 +358,7 @@ Partial Friend Module Globals
     ''' <summary>
     ''' Returns non-zero when mouse or keyboard input is waiting in the calling thread's queue.
     ''' </summary>
-    Public Declare Function GetInputState Lib "user32" () As Long
+    Public Declare Function GetInputState Lib "user32" () As Integer
 
     ''' <summary>
     ''' Only sets focus for windows attached to the calling thread's message queue.

@@ -43,7 +43,7 @@ Namespace 큕
                     If fields.Length > 3 Then
                         n = True
 
-                        If fields(0).Trim.ToUpper <> fn.퀽퀿() Then
+                        If fields(0).Trim.ToUpper <> fn.퀽퀿() AndAlso (fields.Length > 4 OrElse Not (o OrElse hasExtraField)) Then
 
                             ' For the fn.큪퀉() and fn.퀽퀙() actions, field 3 holds an extra value
                             ' and the item list moves to field 4, so such a message needs five
@@ -544,7 +544,11 @@ Namespace 큕
                                 End If
                                 Exit Select
                             Case 8
-                                result.Append(objScrip.Symbol)
+                                If objScrip IsNot Nothing Then
+                                    result.Append(objScrip.Symbol)
+                                Else
+                                    result.Append(fn.퀈())
+                                End If
                                 result.Append(fn.큄())
                                 Exit Select
                             Case 9

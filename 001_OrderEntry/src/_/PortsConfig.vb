@@ -334,9 +334,10 @@ Namespace 큕
 
                 Catch ex As Exception
 
-                    ' Write errors are only logged. If the failure happens partway through, the
-                    ' file may be left holding only some of the lines.
+                    ' Write errors are logged and passed on to the caller. If the failure happens
+                    ' partway through, the file may be left holding only some of the lines.
                     Logger.WriteLog(fn.퀮퀫() & ex.Message)
+                    Throw
 
                 Finally
 

@@ -271,8 +271,9 @@ Partial Module 퀭
             ' True means an eligible visible form was seen, not that one was activated.
             Return bFound
         Catch ex As Exception
+            Logger.WriteLog(ex.Message & ex.StackTrace)
         End Try
-        ' Any exception is swallowed and reported as False.
+        ' Any exception is logged and reported as False.
         Return False
 
     End Function

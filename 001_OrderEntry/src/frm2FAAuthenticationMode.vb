@@ -69,6 +69,8 @@ Public Class frm2FAAuthenticationMode
                 End If
             Catch exp As Exception
                 Logger.WriteLog("Exception in Authentication Response : " & exp.Message)
+                lstAuthMode = ""
+                ShowMessage(Me, "Unable to request the authentication code. Please try again.", "Two Factor Authentication", Text, MessageBoxIcon.Error)
             End Try
             ' The form closes after every request, including an empty reply or an exception.
             Me.Close()

@@ -209,6 +209,7 @@ Public Class frm2FAOTPChgPwdVerification
                 changepwdform1.USLOGINID = USLOGINID
                 changepwdform1.tempSessionId = tempSessionId
                 changepwdform1.ShowDialog(Me)
+                changepwdform1.Dispose()
             Else
                 MyMessage.Show(ReplyArray.getField(OTP_RESPONSE.Status, OTP_RESPONSE.MSG), gstrMyTitle, Me.Text, CustomDialogIcons.Information)
                 CmpOTPText.Text = EMPTY_STRING
@@ -216,6 +217,8 @@ Public Class frm2FAOTPChgPwdVerification
             End If
         Catch ex As Exception
             Logger.WriteLog("EXP_QMSG" & ex.Message)
+            MyMessage.Show(ex.Message, gstrMyTitle, Me.Text, CustomDialogIcons.Information)
+            Exit Sub
         End Try
         Me.Close()
 
@@ -301,18 +304,19 @@ Public Class frm2FAOTPChgPwdVerification
         InstanceOTPGen.MOBILE = MOBILE
         InstanceOTPGen.EMAIL = EMAIL
 
-        InstanceOTPGen.ShowDialog(Me)
-        Me.CmpOTPText.Focus()
-
         ' Only one timer exists at a time. Resend stays disabled for 30000 ms (30 s) until
         ' OnTimerExpiry re-enables it.
-        If TimerExpiry Is Nothing Then
-            cmpBtnOTPChgPwdResend.Enabled = False
-            TimerExpiry = New System.Windows.Forms.Timer()
-            TimerExpiry.Interval = 30000
-            TimerExpiry.Start()
-            AddHandler TimerExpiry.Tick, AddressOf OnTimerExpiry
+        If InstanceOTPGen.TimerExpiry Is Nothing Then
+            InstanceOTPGen.cmpBtnOTPChgPwdResend.Enabled = False
+            InstanceOTPGen.TimerExpiry = New System.Windows.Forms.Timer()
+            InstanceOTPGen.TimerExpiry.Interval = 30000
+            InstanceOTPGen.TimerExpiry.Start()
+            AddHandler InstanceOTPGen.TimerExpiry.Tick, AddressOf InstanceOTPGen.OnTimerExpiry
         End If
+
+        InstanceOTPGen.ShowDialog(Me)
+        InstanceOTPGen.Dispose()
+        Me.CmpOTPText.Focus()
         Me.Close()
     End Sub
 

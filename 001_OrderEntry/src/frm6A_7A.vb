@@ -123,7 +123,7 @@ Partial Public Class frm6A_7A
         str(9) = General.BLANK
         ' If the delivery text matches neither branch, slot 10 is left Nothing.
         If cboDelivery.Text.Trim.ToUpper = DropDownCombo.OATS_Cust_Type_Institutional Then
-            str(10) = TransactionType.Market_Buy
+            str(10) = DropDownCombo.OATS_Cust_Type_Institutional
         ElseIf cboDelivery.Text.Trim.ToUpper = DropDownContract.AllOrNone Then
             str(10) = DropDownCombo.OATS_Cust_Type_Retail_Text
         End If

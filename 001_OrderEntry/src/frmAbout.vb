@@ -3,7 +3,7 @@ Imports System.Configuration
 
 Public Class frmAbout
 
-    Private objPerfMon As frmPerfMon
+    Private Shared objPerfMon As frmPerfMon
 
     Public Sub New()
         InitializeComponent()

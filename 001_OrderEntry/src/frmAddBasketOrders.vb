@@ -229,9 +229,9 @@ Public Class frmAddBasketOrders
                 Dim objResponse As RecordHelper = New RecordHelper(pstrResult)
 
                 If objResponse.getField(0, 0) = SUCCESS_FLAG Then
-                    ' Record 0 holds the status. Responses with five or fewer records add no
+                    ' Record 0 holds the status. Responses with only that record add no
                     ' baskets.
-                    If objResponse.numberOfRecords > 5 Then
+                    If objResponse.numberOfRecords > 1 Then
                         Dim i As Integer
                         For i = 1 To objResponse.records.Length - 1
 
@@ -427,7 +427,7 @@ Public Class frmAddBasketOrders
                         lobjBOI.lobjIScript = ScriptEngineObj.GetScriptByToken(1, CLng(lstrToken), 1, True)
                         ' A token that appears twice in the list aborts the whole order with the
                         ' script-not-found message, and nothing is sent.
-                        If lobjBOI IsNot Nothing AndAlso htScripts.ContainsKey(lstrToken & TokenSeperator) = False Then
+                        If lobjBOI.lobjIScript IsNot Nothing AndAlso htScripts.ContainsKey(lstrToken & TokenSeperator) = False Then
                             lobjBOI.lintQty = CType(lsvDefault.GetItemAt(i, lsvDefault.GetColumnIndex(Constants.OrderBean.f_Units)), Integer)
                             ' A zero or negative quantity on any row aborts the order.
                             If lobjBOI.lintQty <= 0 Then
@@ -712,8 +712,9 @@ Public Class frmAddBasketOrders
             ' This is the basket name stored by the last Go click, not the combo's current text.
             pstrColumnWidth(41) = mstrBasketOrderNumber
         Catch ex As Exception
-            ' The partly filled array is still returned and sent.
+            ' The error is logged and passed on, so a partly filled array is never sent.
             Logger.WriteLog("frmAddBasketOrders::GetValuesContract " & ex.Message)
+            Throw
         End Try
         Return pstrColumnWidth
     End Function

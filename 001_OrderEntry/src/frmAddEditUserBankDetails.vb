@@ -88,7 +88,7 @@ Public Class frmAddEditUserBankDetails
             MyMessage.Show("Id should not be empty", gstrMyTitle, Me.Text, CustomDialogIcons.MG_INFO)
         ElseIf txtAccountName.Text.Trim.Length = 0 Then
             MyMessage.Show("Account Name Cannot be empty", gstrMyTitle, Me.Text, CustomDialogIcons.MG_INFO)
-        ElseIf cboBankName.SelectedItem Is Nothing Then
+        ElseIf cboBankName.SelectedItem Is Nothing OrElse cboBankName.SelectedIndex = 0 Then
             MyMessage.Show("Please Select a Bank", gstrMyTitle, Me.Text, CustomDialogIcons.MG_INFO)
         ElseIf txtBranchName.Text.Trim.Length = 0 Then
             MyMessage.Show("Branch Name Cannot be empty", gstrMyTitle, Me.Text, CustomDialogIcons.MG_INFO)
@@ -140,9 +140,11 @@ Public Class frmAddEditUserBankDetails
                 End If
             Catch ex As Exception
                 Logger.WriteLog("Error during bank details Insertion")
+                MyMessage.Show(ex.Message, gstrMyTitle, Me.Text, CustomDialogIcons.MG_INFO)
+                Return
             End Try
 
-            ' Closes after any outcome: success, a server error message, or an exception.
+            ' Closes after success or a server error message. An exception keeps the form open.
             Me.Close()
         End If
 
@@ -153,7 +155,7 @@ Public Class frmAddEditUserBankDetails
         txtBranchName.Text = Constants.INIT
         ctlBackOfficeId.SetTxtBackOfficeId = Constants.INIT
         cboAccountStatus.SelectedIndex = 0
-        cboBankName.SelectedIndex = 0
+        If cboBankName.Items.Count > 0 Then cboBankName.SelectedIndex = 0
         Me.Close()
     End Sub
 

@@ -74,7 +74,7 @@ Public Class frmAddUserBankDetails
                 SendParamValue(ParametersNames.Field1) = userAccountNo
 
                 SendParamName(ParametersNames.Field2) = AddUserBankTransaction.f_Field2
-                SendParamValue(ParametersNames.Field2) = userBackOfficeId
+                SendParamValue(ParametersNames.Field2) = txtBranchId.Text.Trim
 
 
                 ' The send call blocks until the reply returns, so the wait cursor stays up
@@ -106,6 +106,7 @@ Public Class frmAddUserBankDetails
                 'End of START Ticket 8206
             End If
         Catch ex As Exception
+            Me.Cursor = Cursors.Default
             MyMessage.Show(ex.Message, gstrMyTitle, Me.Text, CustomDialogIcons.Exclamation)
         End Try
 

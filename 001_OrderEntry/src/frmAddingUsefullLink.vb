@@ -13,6 +13,9 @@ Public Class frmAddingUsefullLink
         If txtUrl.Text.Trim.Length = 0 OrElse txtLinkName.Text.Trim.Length = 0 Then
             CommonDialog.MyMessage.Show(MESSAGE_NAME_AND_URL_CAN_NOT_BE_BLANK, gstrMyTitle, MESSAGE_OK, CommonDialog.CustomDialogIcons.WARNING)
             Return
+        ElseIf txtLinkName.Text.Contains(CStr(ColumnDelimiter)) Then
+            CommonDialog.MyMessage.Show("Link name can not contain """ & CStr(ColumnDelimiter) & """.", gstrMyTitle, MESSAGE_OK, CommonDialog.CustomDialogIcons.WARNING)
+            Return
         Else
             'Checking Links name is unique or not.
             Dim listOfChildNodesCollection As ArrayList = SettingsHelp.GetStringArray(SETTINGS_HELP_URL_LIST)

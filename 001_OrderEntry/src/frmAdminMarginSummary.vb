@@ -271,7 +271,7 @@ Partial Public Class frmAdminMarginSummary
                 Exit Sub
             End If
             ' The minimum must be strictly less than the maximum, so 100 and 100 is rejected.
-            If (Integer.Parse(txtMinRange.Text) >= Integer.Parse(txtMaxRange.Text)) Then
+            If (Double.Parse(txtMinRange.Text) >= Double.Parse(txtMaxRange.Text)) Then
                 ShowMessageBox(Me, Max_Should_be_greater_than_Min, g_MessageCaption, Me.Text, MessageBoxIcon.Asterisk)
                 txtMaxRange.Focus()
                 Exit Sub
@@ -281,6 +281,7 @@ Partial Public Class frmAdminMarginSummary
                 If Not IsNumeric(txtMTMPFilterTypeValue.Text) Then
                     ShowMessageBox(Me, EnterNumericVal, g_MessageCaption, Me.Text, MessageBoxIcon.Asterisk)
                     txtMTMPFilterTypeValue.Focus()
+                    Exit Sub
                 End If
             End If
         End If
@@ -814,7 +815,7 @@ Partial Public Class frmAdminMarginSummary
             End If
             stateInfo(0) = pstrBackOfficeId
             stateInfo(1) = pblnReloadGrid
-            BeginInvoke(statusCallback, stateInfo)
+            BeginInvoke(statusCallback, New Object() {pstrBackOfficeId, pblnReloadGrid})
         Else
             Try
 
@@ -1047,10 +1048,14 @@ Partial Public Class frmAdminMarginSummary
 
     ''' <summary>
     ''' Applies an incremental response to rows already in the grid; returned rows with no match are
-    ''' not added. Runs on the calling thread.
+    ''' not added. Calls from other threads are posted to the UI thread.
     ''' </summary>
     Public Sub HandleAsynchronousResponse(ByVal pstrResult As String)
         Dim objRecordHelper As RecordSplitter.RecordHelper
+        If InvokeRequired Then
+            BeginInvoke(New HTTPHelper.ResponseReturned(AddressOf HandleAsynchronousResponse), New Object() {pstrResult})
+            Exit Sub
+        End If
         SyncLock Me
             If Not String.IsNullOrWhiteSpace(pstrResult) Then
                 Dim scolAver As Integer = -1
@@ -1074,11 +1079,13 @@ Partial Public Class frmAdminMarginSummary
                             scolBO = ctlInheritedList.GetColumnIndex(Constants.Orders.BACKOFFICE)
                             scolExch = ctlInheritedList.GetColumnIndex(Constants.SearchConstants.PARAMEXCHANGE)
                             ' Candidate grid rows are those whose average-price cell equals the
-                            ' average price of the first returned row. Every returned row is then
-                            ' matched only among these candidates, by back office and exchange,
+                            ' average price of the returned row. Each returned row is then
+                            ' matched only among its candidates, by back office and exchange,
                             ' ignoring case and surrounding spaces.
-                            arrOrdIndex = ctlInheritedList.FindTextMatchsInRange(objRecordHelper.getFieldByName(5, Constants.AVGPRICE, 1), 0, scolAver, False)
                             For iLineCounter As Integer = 0 To objRecordHelper.getField(0, 2) - 1
+                                ' SetModifiedValueToRecord reads record 5, so the row is put there.
+                                objRecordHelper.records(5) = objRecordHelper.records(5 + iLineCounter)
+                                arrOrdIndex = ctlInheritedList.FindTextMatchsInRange(objRecordHelper.getFieldByName(5 + iLineCounter, Constants.AVGPRICE, 1), 0, scolAver, False)
                                 For ifindcount As Integer = 0 To arrOrdIndex.Length - 1
                                     If objRecordHelper.getFieldByName(5 + iLineCounter, Constants.Orders.BACKOFFICE, 1).Trim.ToUpper = ctlInheritedList.GetItemAt(arrOrdIndex(ifindcount), scolBO).Trim.ToUpper AndAlso _
                                   objRecordHelper.getFieldByName(5 + iLineCounter, Constants.SearchConstants.PARAMEXCHANGE, 1).Trim.ToUpper = ctlInheritedList.GetItemAt(arrOrdIndex(ifindcount), scolExch).Trim.ToUpper Then
@@ -1155,7 +1162,7 @@ Partial Public Class frmAdminMarginSummary
             End If
             If mstrSummaryParams2(2) IsNot Nothing AndAlso mstrSummaryParams2(2).Trim.Length > 0 AndAlso strMarket <> Constants.General.MKT_COMMODITIES_VALUE AndAlso _
                (mstrSummaryParams2(2).Trim <> GetAllName AndAlso mstrSummaryParams2(2).Trim <> GetUser AndAlso _
-               mstrSummaryParams2(2).Trim <> AVG_PRICE) Then
+               mstrSummaryParams2(2).Trim <> GetSecurity) Then
                 strValueTakenCareByAutoRefresh = False
             End If
         Catch ex As Exception
@@ -1230,6 +1237,7 @@ Partial Public Class frmAdminMarginSummary
                         Me.ParentFrame.RemoveFromForms(Me)
                         MyBase.Close()
                         MyBase.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Sizable
+                        Exit Sub
                     End If
                 ElseIf m.WParam <> 17 AndAlso IsResize = False AndAlso m.WParam <> 2 Then
                     Exit Sub

@@ -87,7 +87,7 @@ Public Class frmAdminMessages
             Else
                 'when user delete the last Semicolon(;) then that should removed from the string
                 'Otherwise sending User id as (901221;)
-                mstrValues(MessageParameters.UserName) = IIf(txtClientId.Text.EndsWith(SEMICOLON), txtClientId.Text.Remove(txtClientId.Text.Length - 1), txtClientId.Text)
+                mstrValues(MessageParameters.UserName) = If(txtClientId.Text.EndsWith(SEMICOLON), txtClientId.Text.Remove(txtClientId.Text.Length - 1), txtClientId.Text)
             End If
             mstrParameters(MessageParameters.Message) = UserAlertMessageBean.f_Message
             Dim strResponse As String
@@ -262,7 +262,7 @@ Public Class frmAdminMessages
         ' get richtextbox font 
         Dim mobjFont As Font = lstMessages.Font
         ' it used to draw the text
-        Dim mobjSolidBrush As New SolidBrush(Color.Black)
+        Using mobjSolidBrush As New SolidBrush(Color.Black)
         Dim mCharSearch(1) As Char
         mCharSearch(0) = vbCr
 
@@ -275,7 +275,7 @@ Public Class frmAdminMessages
             str_Line = lstMessages.Lines(mintPrintLineIndex)
 
             ' see whether the information is end of file
-            Do While int_LinesCount < sng_LinesPerPage And str_Line <> Nothing
+            Do While int_LinesCount < sng_LinesPerPage And str_Line IsNot Nothing
                 ' compute the Ypos
                 sng_YPos = sng_topMargin + int_LinesCount * mobjFont.GetHeight(pobjPrintPageEventArgs.Graphics)
 
@@ -293,14 +293,14 @@ Public Class frmAdminMessages
             Loop
 
             ' if it has more information, more page to print
-            If Not str_Line Is Nothing AndAlso str_Line.Trim.Length > 0 Then
+            If Not str_Line Is Nothing Then
                 pobjPrintPageEventArgs.HasMorePages = True
             Else
                 pobjPrintPageEventArgs.HasMorePages = False
             End If
 
-            mobjSolidBrush.Dispose()
         End If
+        End Using
     End Sub
 
     Private Sub lstMessages_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles lstMessages.KeyDown

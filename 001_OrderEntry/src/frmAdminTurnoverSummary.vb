@@ -84,7 +84,7 @@ Public Class frmAdminTurnoverSummary
       RecordError(ApplicationName, Constants.SCREEN_ADMINISTRATION, ex)
     End Try
     If Not sender Is Nothing Then
-      sender.Dispose()
+      sender.Hide()
     End If
 
     ' The form is shown again and the cursor reset even when reading the selected user failed.
@@ -197,7 +197,7 @@ Public Class frmAdminTurnoverSummary
   End Sub
 
 
-  Private Sub cboExchange_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs)
+  Private Sub cboExchange_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboExchange.SelectionChangeCommitted
     util.OnExchangesChanged(Me.cboExchange, Me.cboMarket, Me.cboSegment, True, Nothing, False)
   End Sub
 

@@ -180,13 +180,13 @@ Public Class frmBankAccount
                 Exit Sub
             End If
         End If
-        keys(0) = UserBankBean.f_BnkId
-        values(0) = CType(cmbBanks.SelectedItem, Application).AppVal
-        keys(1) = UserBean.f_BackOfficeId
-        values(1) = txtBackOfficeId.Text.Trim()
-        keys(2) = UserBankBean.BankAccountNumber
-        values(2) = txtBankAccountNumber.Text.Trim()
         Try
+            keys(0) = UserBankBean.f_BnkId
+            values(0) = CType(cmbBanks.SelectedItem, Application).AppVal
+            keys(1) = UserBean.f_BackOfficeId
+            values(1) = txtBackOfficeId.Text.Trim()
+            keys(2) = UserBankBean.BankAccountNumber
+            values(2) = txtBankAccountNumber.Text.Trim()
             ' Inputs are locked during the post. The Catch swallows errors, so the form is
             ' re-enabled after success, failure or exception.
             setDisableForm()
@@ -203,6 +203,7 @@ Public Class frmBankAccount
             End If
         Catch ex As Exception
             Logger.WriteLog(ex.Message)
+            MyMessage.Show(dictionary.SYSTEM_ERROR_CONNECTION, dictionary.itemvalue, Me.Text, CustomDialogIcons.ErrorIcon)
         End Try
         setEnableForm()
     End Sub

@@ -78,11 +78,11 @@ Public Class frmBearish
 
     Private Sub frmBearish_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ctlInheritedList.ScreenId = Constants.ScreenConstants.SCREEN_LIST_MOSTACTIVEBYVALUE
-        Me.FillListView()
         lblGroupSeries.Visible = False
         cboGroupSeries.Visible = False
         ' FindString returns -1 when the text is missing, which leaves nothing selected.
         CboTop.SelectedIndex = CboTop.FindString("6 Digit")
+        Me.FillListView()
         큕.퀭.큕(Me, pnlSearch, "Top Bullish Script", 3, ctlInheritedList, dockmanger)
         If cboGroupSeries.Items.Count > 0 Then
             cboGroupSeries.SelectedIndex = 0
@@ -195,7 +195,10 @@ Public Class frmBearish
     End Function
 
     Private Sub OnResponseReceived(ByVal FromQueue As String)
-        CheckForIllegalCrossThreadCalls = False
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New Action(Of String)(AddressOf OnResponseReceived), FromQueue)
+            Return
+        End If
         Dim objRecordHelper As New RecordHelper(FromQueue)
         ' Field 0 of record 0 is a status. On 0 the whole response goes to the grid, otherwise
         ' field 1 is shown as the message.

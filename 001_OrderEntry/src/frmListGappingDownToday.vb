@@ -233,7 +233,10 @@ Public Class frmListGappingDownToday
 
 
     Private Sub ReceivedResponse(ByVal httpResponse As String)
-        Windows.Forms.Control.CheckForIllegalCrossThreadCalls = False
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New Action(Of String)(AddressOf ReceivedResponse), httpResponse)
+            Exit Sub
+        End If
 
         ctlInheritedList.ClearObjects()
 

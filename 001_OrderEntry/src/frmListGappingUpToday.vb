@@ -83,7 +83,10 @@ Partial Public Class frmListGappingUpToday
     Private Sub FillListView(ByVal response As String)
         ' The list is cleared before the return code is checked, so a failed fetch leaves it empty
         ' and shows only the warning.
-        System.Windows.Forms.Control.CheckForIllegalCrossThreadCalls = False
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New Action(Of String)(AddressOf FillListView), response)
+            Exit Sub
+        End If
         Me.ctlInheritedList.ClearObjects()
         Dim oRecordCollection As New RecordHelper(response)
 

@@ -79,7 +79,10 @@ Public Class frmListStocksGainingMomentum
 
     Private Sub handleResponse(ByVal strResponse As String)
 
-        Windows.Forms.Form.CheckForIllegalCrossThreadCalls = False
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New Action(Of String)(AddressOf handleResponse), strResponse)
+            Exit Sub
+        End If
 
         ctlInheritedList.ClearObjects()
 

@@ -69,7 +69,10 @@ Public Class frmListStocksLoosingMomentum
         End Try
     End Sub
     Private Sub FillListViewRespone(ByVal strResult As String)
-        Control.CheckForIllegalCrossThreadCalls = False
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New Action(Of String)(AddressOf FillListViewRespone), strResult)
+            Exit Sub
+        End If
         ' The grid is cleared before the status check, so a failed reply leaves it empty.
         ctlInheritedList.ClearObjects()
         Dim RecordParser As New RecordSplitter.RecordHelper(strResult)

@@ -200,6 +200,7 @@ Public Class frmBroker
 
         Catch ex As Exception
             OBTradingUi.WpfMain.ShowException(Text, Constants.General.ERROR_OCCURED, ex)
+            Exit Sub
         End Try
 
 

@@ -16,6 +16,12 @@ Public Class frmBrokerageDetails
 
     '************************* Class Level Variables *******************************************
     Public lstrMessage As String
+    Private mfntBold As Font
+    Private mfntRegular As Font
+    Private mblnBaseSizeSaved As Boolean
+    Private mintBaseFormHeight As Integer
+    Private mintBaseListHeight As Integer
+    Private mptBaseGroupLocation As Point
 
     '*********************************************************************************************
 
@@ -38,17 +44,32 @@ Public Class frmBrokerageDetails
 
         lSbLabelText = New StringBuilder
         Try
+            If Not mblnBaseSizeSaved Then
+                mintBaseFormHeight = Me.Height
+                mintBaseListHeight = lvBrokerageDetails.Height
+                mptBaseGroupLocation = GroupBox1.Location
+                mblnBaseSizeSaved = True
+            End If
+            Me.Size = New Size(Me.Width, mintBaseFormHeight)
+            lvBrokerageDetails.Size = New Size(lvBrokerageDetails.Width, mintBaseListHeight)
+            GroupBox1.Location = mptBaseGroupLocation
             lvBrokerageDetails.Columns.Clear()
             lvBrokerageDetails.Items.Clear()
+            GroupBox1.Text = String.Empty
+            lblMsg.Text = String.Empty
             ' lstrMessage must contain at least three "~" sections: the second holds "|"-separated
             ' headers and the third holds the matching values. A missing section or Nothing raises
             ' an exception, which is caught and logged, leaving the list empty.
             lArrHeader = lstrMessage.Split("~")(1).Split("|")
             lArrVal = lstrMessage.Split("~")(2).Split("|")
 
-            ' If the counts differ, nothing is shown and the label keeps its previous text.
+            ' If the counts differ, nothing is shown and the label stays empty.
             If lArrHeader.Length = lArrVal.Length Then
-                lvBrokerageDetails.Font = New Font(lvBrokerageDetails.Font, FontStyle.Bold)
+                If mfntBold Is Nothing Then
+                    mfntBold = New Font(lvBrokerageDetails.Font, FontStyle.Bold)
+                    mfntRegular = New Font(lvBrokerageDetails.Font, FontStyle.Regular)
+                End If
+                lvBrokerageDetails.Font = mfntBold
                 ' A ListView puts the item's own text in column 0, so a zero-width first column
                 ' hides it. Header and value go in subitems 1 and 2.
                 lvBrokerageDetails.Columns.Add("", 0)
@@ -73,14 +94,14 @@ Public Class frmBrokerageDetails
                     If lintRowCount < lArrHeader.Length - 4 Then
                         litemBroac = New ListViewItem()
                         litemBroac.UseItemStyleForSubItems = False  'Added to change the font and font-type of subitem
-                        litemBroac.Font = New Font(lvBrokerageDetails.Font, FontStyle.Bold)
+                        litemBroac.Font = mfntBold
                         litemBroac.SubItems.Add(lArrHeader(lintRowCount))
                         litemBroac.SubItems.Add(lArrVal(lintRowCount))
-                        litemBroac.SubItems(1).Font = New Font(lvBrokerageDetails.Font, FontStyle.Regular)
-                        litemBroac.SubItems(2).Font = New Font(lvBrokerageDetails.Font, FontStyle.Regular)
+                        litemBroac.SubItems(1).Font = mfntRegular
+                        litemBroac.SubItems(2).Font = mfntRegular
                         If lintRowCount = lArrHeader.Length - 5 Then
-                            litemBroac.SubItems(1).Font = New Font(lvBrokerageDetails.Font, FontStyle.Bold)
-                            litemBroac.SubItems(2).Font = New Font(lvBrokerageDetails.Font, FontStyle.Bold)
+                            litemBroac.SubItems(1).Font = mfntBold
+                            litemBroac.SubItems(2).Font = mfntBold
                         End If
                         lvBrokerageDetails.Items.Add(litemBroac)
 

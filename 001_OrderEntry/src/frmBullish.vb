@@ -113,9 +113,6 @@ Public Class frmBullish
 
 
         ctlInheritedList.ScreenId = SCREEN_LIST_MOSTACTIVEBYVALUE
-        ' This runs before CboTop is set to TOP_STOCK_10, so the first request sends whatever Top
-        ' text the combo holds at that point.
-        FillListView()
         lblGroupSeries.Visible = False
         cboGroupSeries.Visible = False
         CboTop.SelectedIndex = CboTop.FindString(TOP_STOCK_10)
@@ -125,6 +122,8 @@ Public Class frmBullish
         If cboGroupSeries.Items.Count > 0 Then
             cboGroupSeries.SelectedIndex = 0
         End If
+
+        FillListView()
 
     End Sub
 
@@ -227,7 +226,7 @@ Public Class frmBullish
 
         ' The three arrays are read as parallel, where index i is the same selected row in each.
         strExchanges = ctlInheritedList.GetAllTheSelectedValues(CType(MyBase.GetValue(KeyMapConstants.EXCHANGE, a.fn.퀰큣()), FormColumnMap).ActualColumnName)
-        strMarkets = ctlInheritedList.GetAllTheSelectedValues(TOKEN)
+        strMarkets = ctlInheritedList.GetAllTheSelectedValues(CType(MyBase.GetValue(KeyMapConstants.MARKET, a.fn.퀰큣()), FormColumnMap).ActualColumnName)
         strScriptIds = ctlInheritedList.GetAllTheSelectedValues(CType(MyBase.GetValue(KeyMapConstants.TOKEN, a.fn.퀰큣()), FormColumnMap).ActualColumnName)
 
         PobjScripts = New ScriptCollection
@@ -284,7 +283,10 @@ Public Class frmBullish
 #Region "Scan Logic "
 
     Private Sub HandleSnapShots(ByVal strResponseString As String)
-        Control.CheckForIllegalCrossThreadCalls = False
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New Action(Of String)(AddressOf HandleSnapShots), strResponseString)
+            Exit Sub
+        End If
 
         Dim objrecordBreadth As RecordHelper
         objrecordBreadth = New RecordHelper(strResponseString)

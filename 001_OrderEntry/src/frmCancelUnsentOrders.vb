@@ -95,8 +95,8 @@ Public Class frmCancelUnsentOrders
 
     ''' <summary>
     ''' Builds the base local-store filter from the order ids reported by ZALRORO.Order, the
-    ''' confirmation transaction codes and the remaining volume. It returns an empty string if
-    ''' anything throws.
+    ''' confirmation transaction codes and the remaining volume. Anything that throws is logged and
+    ''' passed on to the caller.
     ''' </summary>
     Public Overridable Function GetOrdersToDisplay() As String
         Dim sbDisplay As New StringBuilder
@@ -128,6 +128,8 @@ Public Class frmCancelUnsentOrders
             sbDisplay.Append(StockConstants.LESS_THAN_ZERO)
             Return sbDisplay.ToString
         Catch Exp As System.Exception
+            Logger.WriteLog("frmCancelUnsentOrders GetOrdersToDisplay method() : " & Exp.Message)
+            Throw
         End Try
         Return NULL_STRING
     End Function
@@ -233,7 +235,7 @@ Public Class frmCancelUnsentOrders
 
             Return sbOrderFilter.ToString
         Catch ex As Exception
-            Return NULL_STRING
+            Throw
         End Try
     End Function
 
@@ -302,6 +304,8 @@ Public Class frmCancelUnsentOrders
             Return True
         Catch ex As System.Exception
             Logger.WriteLog("frmCancelUnsentOrders objectExecute method : " & ex.Message)
+            Me.Cursor = Cursors.Default
+            Me.EnableButtons(True)
             Return False
         End Try
     End Function
@@ -376,6 +380,7 @@ Public Class frmCancelUnsentOrders
 
             Catch ex As System.Exception
                 Logger.WriteLog("frmCancelUnsentOrders cmpButton1_Click method : " & ex.Message)
+                MyMessage.Show("The Order(s) could not be cancelled: " & ex.Message, objMainForm, Me.Text, CustomDialogIcons.Stop)
 
             End Try
             Me.EnableButtons(True)

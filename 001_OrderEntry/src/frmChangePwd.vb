@@ -84,9 +84,8 @@ Public Class frmChangePwd
                 txtConfirmPwd.Focus()
                 Exit Sub
             Else
-                ' Trans passwords are matched after trimming, while the login passwords above are
-                ' compared exactly as typed.
-                If Not (txtNewTransPwd.Text.Trim = txtConfirmTransPwd.Text.Trim) Then
+                ' Trans passwords are compared as typed and sent, like the login passwords above.
+                If Not (txtNewTransPwd.Text = txtConfirmTransPwd.Text) Then
                     Call MyMessage.Show("New Trans Password does not match the Confirm Trans Password.", gstrMyTitle, Me.Text, CustomDialogIcons.IconWarning)
                     mstrResult = Chr(0)
                     Exit Sub

@@ -47,9 +47,9 @@ Public Class frmChangeTransPwd
             txtConfirmTransPwd.Focus()
             Exit Sub
         End If
-        ' Checks use trimmed text, but the untrimmed text is sent below, so leading or trailing
-        ' spaces reach the server.
-        If txtNewTransPwd.Text.Trim <> txtConfirmTransPwd.Text.Trim Then
+        ' The match check compares the untrimmed text that is sent below, so leading or trailing
+        ' spaces must agree in both fields.
+        If txtNewTransPwd.Text <> txtConfirmTransPwd.Text Then
             MyMessage.Show("New Password doesn't match with confirm password", gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Warning)
             Exit Sub
         End If

@@ -405,7 +405,7 @@ Public Class frmChart
             End If
         End If
         ' Afterwards the new trimmed key points to this form.
-        AppCore.Globals.htblChartedScripts.Add(pstrNewKey.Trim, Me)
+        AppCore.Globals.htblChartedScripts(pstrNewKey.Trim) = Me
     End Sub
 
     ''' <summary>

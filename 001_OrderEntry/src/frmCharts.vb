@@ -37,6 +37,7 @@ Public Class frmCharts
 
         ctlWebBrowser = New AxSHDocVw.AxWebBrowser
         ctlWebBrowser.Dock = DockStyle.Fill
+        Me.Controls.Add(ctlWebBrowser)
 
 
     End Sub

@@ -46,7 +46,7 @@ Partial Class frmCheckNewRelease
         '
         'frmCheckNewRelease
         '
-        Me.AccessibleRole = System.Windows.Forms.AccessibleRole.IpAddress
+        Me.AccessibleRole = System.Windows.Forms.AccessibleRole.Window
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
         Me.AutoValidate = System.Windows.Forms.AutoValidate.EnablePreventFocusChange
         Me.ClientSize = New System.Drawing.Size(543, 247)

@@ -110,6 +110,7 @@ Partial Public Class frmChgPwdBeforeLogin
                     gSecurityFlag = 1
                 End If
             End Try
+            sarParameters(PWD_PARAMETERS.securityFlag) = CStr(gSecurityFlag)
 
             If gSecurityFlag = 1 Then
                 Dim encryptedVal As String

@@ -148,6 +148,7 @@ Public Class frmBankAccount
 
         ' The old account number belonged to the previous client.
         txtBankAccountNumber.Text = Fn.getNone
+        btnAction.Text = Fn.getAdd
         ' The search form is disposed after each pick, and FindButton_Click makes a new one when
         ' it sees IsDisposed.
         sender.Dispose()

@@ -137,6 +137,7 @@ Public Class frmDPAccount
         cmbDPs.Items.Clear()
         ' Needs m_DPs created by LoadDP. Items come in Hashtable order, not in the order the
         ' server sent them.
+        If m_DPs Is Nothing Then Return
         Dim v_en As System.Collections.IDictionaryEnumerator = m_DPs.GetEnumerator()
         Do While v_en.MoveNext()
             cmbDPs.Items.Add(New DP(v_en.Key, v_en.Value))
@@ -164,6 +165,7 @@ Public Class frmDPAccount
         End If
         ' Clears a number loaded for the previous client so it is not saved under the new id.
         txtDPAccountNumber.Text = String.Empty
+        btnAction.Text = ACTION_ADD
         sender.Clear()
         ' Shows this form again after btnFind_Click hid it.
         Me.Visible = True

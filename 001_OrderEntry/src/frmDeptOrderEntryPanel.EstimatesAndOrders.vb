@@ -25,7 +25,7 @@ Partial Public Class frmDeptOrderEntryPanel
 
         If mblnloadcomplete Then
             If Me.txtPrice.Text.Trim() <> "" Then
-                If Me.txtQty.Text.Trim() <> "" Then
+                If Me.txtQty.Text.Trim() <> "" AndAlso Not Me.mobjDeptOrderEntry.DeptContract Is Nothing Then
 
 
                     ' Accrued interest scales with quantity. For example, 10 units at 2.5 accrued
@@ -423,9 +423,9 @@ Partial Public Class frmDeptOrderEntryPanel
         Me.SetRetentionDate(Me.cmbOrderRetentionStatus.Text)
 
         If Me.mobjDeptOrderEntry.OrderRetentionStatus = Constants.General.GOOD_TILL_DATE Then
-            Me.dtpDateTime.Value = New Date(Me.mobjDeptOrderEntry.GoodTillDate)
+            Me.dtpDateTime.Value = CDate(General.EMPTY_DATE).AddSeconds(Me.mobjDeptOrderEntry.GoodTillDate)
         ElseIf Me.mobjDeptOrderEntry.OrderRetentionStatus = Constants.General.GOOD_TILL_TIME Then
-            Me.dtpDateTime.Value = New Date(Me.mobjDeptOrderEntry.GoodTillDate)
+            Me.dtpDateTime.Value = CDate(General.EMPTY_DATE).AddSeconds(Me.mobjDeptOrderEntry.GoodTillDate)
         End If
 
         ' Estimates are recalculated only after every stored value has been written back into the
@@ -610,7 +610,7 @@ Partial Public Class frmDeptOrderEntryPanel
         If Me.mobjDeptOrderEntry.DeptContract.Segment = DebtSegment.Retail Then
             ' The retail nominal value must be at least one face value and an exact multiple of
             ' it. For example, with face 1000, 2500 is rejected and 3000 passes.
-            If CDec(Me.txtEnterPrice.Text) < Me.mobjDeptOrderEntry.DeptContract.FaceValue Then
+            If String.IsNullOrWhiteSpace(Me.txtEnterPrice.Text) OrElse CDec(Me.txtEnterPrice.Text) < Me.mobjDeptOrderEntry.DeptContract.FaceValue Then
                 Me.txtEnterPrice.Focus()
                 Return Messages.PRICE_LESS_FACEVALUE & CStr(Me.mobjDeptOrderEntry.DeptContract.FaceValue) & Messages.ENTER_PRICE_MULTIPLE_FACEVALUE
             ElseIf CDbl(Me.txtEnterPrice.Text) Mod Me.mobjDeptOrderEntry.DeptContract.FaceValue <> 0 Then

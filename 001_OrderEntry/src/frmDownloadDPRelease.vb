@@ -163,6 +163,13 @@ Public Class frmDownloadDPRelease
                                 fileName = a.fn.퀈()
                             Catch ex As Exception
                                 Infrastructure.Logger.WriteLog(a.fn.퀭퀟() + ex.Message)
+                                If Not sw Is Nothing Then
+                                    Try
+                                        sw.Close()
+                                    Catch closeEx As Exception
+                                        Infrastructure.Logger.WriteLog(a.fn.퀭퀟() + closeEx.Message)
+                                    End Try
+                                End If
                                 sw = Nothing
                             End Try
                         End If

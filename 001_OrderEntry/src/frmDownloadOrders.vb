@@ -99,9 +99,12 @@ Public Class frmDownloadOrders
                                     ' An order with blank contents is neither written nor counted.
                                     If orderData IsNot Nothing AndAlso orderData.Trim <> String_2 Then
                                         objWriteFile = New StreamWriter(SaveDwnldOrders.FileName)
-                                        objWriteFile.WriteLine(orderData)
-                                        objWriteFile.Flush()
-                                        objWriteFile.Close()
+                                        Try
+                                            objWriteFile.WriteLine(orderData)
+                                            objWriteFile.Flush()
+                                        Finally
+                                            objWriteFile.Close()
+                                        End Try
 
                                         objWriteFile = Nothing
                                         bDataToDwnLoad = True

@@ -110,6 +110,12 @@ Public Class frmDownloadPaymentRelease
 
                             Catch fileException As Exception
                                 Logger.WriteLog(CErrorCreatePDF & fileException.Message)
+                                If pdfFile IsNot Nothing Then
+                                    Try
+                                        pdfFile.Close()
+                                    Catch
+                                    End Try
+                                End If
                                 pdfFile = Nothing
                             End Try
                         End If

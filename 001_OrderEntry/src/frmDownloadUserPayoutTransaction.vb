@@ -56,8 +56,7 @@ Public Class frmDownloadUserPayoutTransaction
         Try
             ' Check whether the user is sub user or main user
             strSubUserBackOfficeId = ctlBackOffice.SubUserBackOfficeId
-            ' An empty sub-user id falls back to the main user for the request. The file name
-            ' below still reads the control directly, so it then starts with "-".
+            ' An empty sub-user id falls back to the main user for the request and the file name.
             If strSubUserBackOfficeId = String.Empty Then
                 strSubUserBackOfficeId = gobjUtilityLoginDetails.UserBackOfficeId
             End If
@@ -86,7 +85,7 @@ Public Class frmDownloadUserPayoutTransaction
             End If
 
             ' Create file name
-            strFileNameWithPath = Application.StartupPath & My.Resources.UserTransactionFolder & ctlBackOffice.SubUserBackOfficeId & "-"
+            strFileNameWithPath = Application.StartupPath & My.Resources.UserTransactionFolder & strSubUserBackOfficeId & "-"
 
             If dtpStartDateTime.Checked = True Then
                 strFileNameWithPath = strFileNameWithPath & Format(dtpStartDateTime.Value.ToString(My.Resources.GetTradeLogDateTimeFormat), String.Empty) & My.Resources.Trdlogsubstring

@@ -414,13 +414,15 @@ Public Class frmEarlyRecallReturn
                 CType(order, DerivativesOrderInfo).Token = CType(order, DerivativesOrderInfo).ContractInfo.Id
             End If
 
-            order.LoginId = pstrBackOfficeId
-            order.BackOfficeId = pstrBackOfficeId
-            order.Exchange = CStr(pintExchangeId)
-            order.Market = CStr(pintMarketId)
-            order.Token = oScript.Id
+            If order IsNot Nothing Then
+                order.LoginId = pstrBackOfficeId
+                order.BackOfficeId = pstrBackOfficeId
+                order.Exchange = CStr(pintExchangeId)
+                order.Market = CStr(pintMarketId)
+                order.Token = oScript.Id
 
-            arrOrderDetails.Add(order)
+                arrOrderDetails.Add(order)
+            End If
         Else
             MyMessage.Show(Constants.General.SCRIP_NOT_FOUND, GlobalVariables.MainForm, Text, CustomDialogIcons.Error)
         End If
@@ -459,6 +461,10 @@ Public Class frmEarlyRecallReturn
             txtQuantity.Focus()
             Return False
         ElseIf txtAmount.Text.Trim.Length = 0 Then
+            MyMessage.Show(Constants.General.PRICE_MSG, GlobalVariables.MainForm, Text, CustomDialogIcons.Error)
+            txtAmount.Focus()
+            Return False
+        ElseIf Not IsNumeric(txtAmount.Text.Trim) Then
             MyMessage.Show(Constants.General.PRICE_MSG, GlobalVariables.MainForm, Text, CustomDialogIcons.Error)
             txtAmount.Focus()
             Return False

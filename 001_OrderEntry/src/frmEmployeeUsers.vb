@@ -73,6 +73,7 @@ Public Class frmEmployeeUsers
         Catch ex As Exception
             Cursor = Cursors.Default
             HTTPRequestHelper.MyHTTPRequest.doLogout(Me.Text, LoginMsg1, ex)
+            Exit Sub
         End Try
 
 
@@ -142,7 +143,9 @@ Public Class frmEmployeeUsers
             Try
                 strOutputString = HTTPRequestHelper.MyHTTPRequest.sendRequest(Constants.UserConstants.URL_LIST_EMPLOYEES, arrKeyFieldNames, arrKeyFieldValues, False, Nothing, False, Constants.General.EMPTY_STR)
             Catch ex As Exception
-
+                Cursor = Cursors.Default
+                HTTPRequestHelper.MyHTTPRequest.doLogout(Me.Text, LoginMsg1, ex)
+                Exit Sub
             End Try
             objRecordHelper = New RecordSplitter.RecordHelper(strOutputString)
             If objRecordHelper.getField(0, 2) > 0 Then

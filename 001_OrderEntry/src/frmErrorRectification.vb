@@ -121,6 +121,8 @@ Public Class frmErrorRectification
             strResponse = UpdateHTTP(General.STRING_EMPTY, objHeaders, objFields, False, Nothing, False, General.STRING_EMPTY)
 
         Catch objException As Exception
+            CommonDialog.MyMessage.Show(objException.Message, strApplicationName, Me.MyText, CommonDialog.CustomDialogIcons.ERRORICON)
+            Exit Sub
         End Try
 
         Dim objRecordHelper As New RecordSplitter.RecordHelper(strResponse)
@@ -240,19 +242,18 @@ Public Class frmErrorRectification
             End If
 
             If eventArgs.KeyCode = System.Windows.Forms.Keys.Down Then
-                ' Int16 limits volume stepping to -32768 to 32767. Beyond that, or on empty text,
-                ' the exception is swallowed and nothing changes.
-                If Not (System.Convert.ToInt16(Me.txtQuantity.Text.Trim) = intBoardLot) Then
-                    Me.txtQuantity.Text = System.Convert.ToInt16(Me.txtQuantity.Text.Trim) - intBoardLot
+                ' On empty or non-numeric text, the exception is swallowed and nothing changes.
+                If Not (System.Convert.ToInt64(Me.txtQuantity.Text.Trim) = intBoardLot) Then
+                    Me.txtQuantity.Text = System.Convert.ToInt64(Me.txtQuantity.Text.Trim) - intBoardLot
                 End If
 
                 ' A negative result is reset to one lot. With a lot of 50, Down takes 120 to 70,
                 ' then 20, then 50.
-                If System.Convert.ToInt16(Me.txtQuantity.Text) < 0 Then
+                If System.Convert.ToInt64(Me.txtQuantity.Text) < 0 Then
                     Me.txtQuantity.Text = intBoardLot
                 End If
             ElseIf eventArgs.KeyCode = System.Windows.Forms.Keys.Up Then
-                Me.txtQuantity.Text = System.Convert.ToInt16(Me.txtQuantity.Text.Trim) + intBoardLot
+                Me.txtQuantity.Text = System.Convert.ToInt64(Me.txtQuantity.Text.Trim) + intBoardLot
             End If
         Catch objException As Exception
         End Try

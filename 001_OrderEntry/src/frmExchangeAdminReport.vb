@@ -77,6 +77,7 @@ Public Class frmExchangeAdminReport
             End If
 
         Catch ex As Exception
+            Logger.WriteLog("frmExchangeAdminReport: building report address from config file. " & ex.Message)
             Me.Cursor = Cursors.Default
         End Try
 

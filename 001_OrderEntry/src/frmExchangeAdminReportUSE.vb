@@ -169,6 +169,10 @@ Public Class frmExchangeAdminReportUSE
     Private Sub ClientSideResponseReturned(ByVal result As String)
         Try
 
+            If Me.InvokeRequired Then
+                Me.BeginInvoke(New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf ClientSideResponseReturned), result)
+                Return
+            End If
             Control.CheckForIllegalCrossThreadCalls = False
             '레코드분리자 에서해당값배정
             Dim RecordHelperObj As New RecordSplitter.RecordHelper(result)
@@ -280,7 +284,7 @@ Public Class frmExchangeAdminReportUSE
 
         Else
             Idx = ctlInheritedListNetPosition.GetColumnIndex("")
-            If ctlInheritedListOrder.CheckBoxes = True Then
+            If ctlInheritedListNetPosition.CheckBoxes = True Then
                 lstcou = ctlInheritedListNetPosition.CheckedItems.Count
                 TotL = ctlInheritedListNetPosition.CheckedItems
             Else

@@ -121,7 +121,7 @@ Public Class frmExchangeErrorMessages
             ctlInheritedList.SetMessage(strMessage)
             ctlInheritedList.Refresh()
         Catch objExp As Exception
-
+            CommonDialog.MyMessage.Show(objExp.Message, gstrModuleName, Me.Text, CommonDialog.CustomDialogIcons.dlgIconError)
         End Try
     End Sub
 
@@ -142,7 +142,8 @@ Public Class frmExchangeErrorMessages
     End Sub
 
     Private Sub cboExchange_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cboExchange.SelectedIndexChanged
-        FillComboWithValues()
+        gobjUtilityEMS.FillMarketCombo(CType(cboMarket, ComboBox), True)
+        gobjUtilityEMS.FillSegmentCombo(CType(cboSegment, ComboBox), True, False)
     End Sub
 
     Private Sub cboMarket_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboMarket.SelectedIndexChanged

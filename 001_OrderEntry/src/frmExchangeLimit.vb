@@ -284,9 +284,9 @@ Public Class frmExchangeLimit
             ReDim m_arrsbufField_setLimit(9)
             ReDim m_arrsbufField_Value_setLimit(9)
 
-            m_arrsbufField_setLimit(0) = Enums.SetLimit_Param.TMGRPCODE
-            m_arrsbufField_setLimit(1) = Enums.SetLimit_Param.MEMBER_TYPE
-            m_arrsbufField_setLimit(2) = Enums.SetLimit_Param.LIMITVALUE
+            m_arrsbufField_setLimit(0) = Enums.SetLimit_Param.LIMITVALUE
+            m_arrsbufField_setLimit(1) = Enums.SetLimit_Param.TMGRPCODE
+            m_arrsbufField_setLimit(2) = Enums.SetLimit_Param.MEMBER_TYPE
             m_arrsbufField_setLimit(3) = Enums.SetLimit_Param.CLEARING_LIMIT_VALUE
             m_arrsbufField_setLimit(4) = Enums.SetLimit_Param.CMELMMARGINFLAG
 

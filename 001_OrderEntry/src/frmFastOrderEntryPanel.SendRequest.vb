@@ -34,10 +34,10 @@ Partial Public Class frmFastOrderEntryPanel
     ' *************************************************************************************************************************************************
     Private Sub txtPrice_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
 
-        ' AndAlso binds tighter than OrElse, so this reads as (USE or ZALVITRO, and the exchange id
+        ' AndAlso binds tighter than OrElse, so this reads as (USE or ZALVITRO, and the contract group
         ' equal to MKT_CURRENCY_VALUE) OrElse (ZALVITRO derivatives with derivativesZalvitroRemarksFlag
         ' set). Add parentheses to the whole line before changing it.
-        If (m_ExchangeId = Constants.General.EX_USE_VALUE OrElse m_ExchangeId = Constants.General.EX_ZALVITRO_VALUE) AndAlso m_ExchangeId = Constants.General.MKT_CURRENCY_VALUE OrElse (m_ExchangeId = Constants.General.EX_ZALVITRO_VALUE AndAlso m_ContractGroup = Constants.General.MKT_DERIVATIVE_VALUE AndAlso derivativesZalvitroRemarksFlag) Then
+        If (m_ExchangeId = Constants.General.EX_USE_VALUE OrElse m_ExchangeId = Constants.General.EX_ZALVITRO_VALUE) AndAlso m_ContractGroup = Constants.General.MKT_CURRENCY_VALUE OrElse (m_ExchangeId = Constants.General.EX_ZALVITRO_VALUE AndAlso m_ContractGroup = Constants.General.MKT_DERIVATIVE_VALUE AndAlso derivativesZalvitroRemarksFlag) Then
 
             ' If an earlier handler has already consumed the key, it is left alone.
             If Not e.Handled Then
@@ -311,9 +311,9 @@ Partial Public Class frmFastOrderEntryPanel
         'Manage IOC for ZALVITRO CF Order
         If (m_ContractGroup = Constants.General.MKT_CURRENCY_VALUE OrElse m_ContractGroup = Constants.General.MKT_DERIVATIVE_VALUE) AndAlso m_ExchangeId = Constants.General.EX_ZALVITRO_VALUE Then
             ' This runs last, so for ZALVITRO currency and derivatives it overrides the visibility
-            ' chosen above. Contains is a substring test, so any disclosed text containing
-            ' DefaultZero hides the trigger fields.
-            If (cmbDisclosed.Text.ToString.Contains(Constants.OrderConstants.DefaultZero)) Then
+            ' chosen above. Disclosed text equal to DefaultZero (ignoring surrounding spaces)
+            ' hides the trigger fields.
+            If (cmbDisclosed.Text.ToString.Trim = Constants.OrderConstants.DefaultZero) Then
                 cmbDisclosed.Visible = False
                 txtTrig.Visible = False
                 lblTriggerPrice.Enabled = False
@@ -644,8 +644,9 @@ Partial Public Class frmFastOrderEntryPanel
             Return False
         Catch ex As Exception
             ' Any exception while building or sending, such as CInt on a non-numeric id or Trim on
-            ' a Nothing field, ends here. Nothing is sent, and the caller cannot tell it apart
-            ' from a disconnected socket.
+            ' a Nothing field, ends here. Nothing is sent and the exception is logged; the caller
+            ' only sees False.
+            Infrastructure.Logger.WriteLog(ex.ToString())
             Return False
         End Try
 

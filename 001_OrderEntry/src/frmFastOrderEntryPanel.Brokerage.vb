@@ -292,6 +292,7 @@ Partial Class frmFastOrderEntryPanel
             End If
             Return False
         Catch ex As Exception
+            Logger.WriteLog("OrderConfirmationMessageCash: " + ex.Message.ToString())
             Return False
         End Try
     End Function

@@ -88,6 +88,8 @@ Partial Public Class frmFastOrderEntryPanel
             End If
         Catch ex As System.Exception
             Infrastructure.Logger.WriteLog(MarketWatch.LanguageConstants.MsgErrInverifyingCashOrder & ex.Message.ToString)
+            pstrReturnMessage = MarketWatch.LanguageConstants.MsgErrInverifyingCashOrder
+            Return False
         End Try
         Return True
     End Function

@@ -142,12 +142,12 @@ Partial Public Class frmFastOrderEntryPanel
                         ctlBackOfficeId.SetTxtBackOfficeId = strLastUsedBackOfficeID '3.2.2.3
                         'IF MODE IS ADD
                     ElseIf Me.CURRENT_MODE = BuySellCashControl.MODES.Add Then '3.3.5.2
-                        ' In Add mode the saved pro ID wins over the non-pro ID, whatever the pro
-                        ' checkbox says.
-                        If strLastSelectedBackOfficeIDPro.Trim <> fn.EmptyString Then '3.3
-                            ctlBackOfficeId.SetTxtBackOfficeId = strLastSelectedBackOfficeIDPro '3.3
-                        ElseIf strLastSelectedBackOfficeIDNonPro.Trim.Length > 0 Then '3.3
+                        ' In Add mode the saved non-pro ID wins over the pro ID for a non-pro
+                        ' order.
+                        If strLastSelectedBackOfficeIDNonPro.Trim.Length > 0 Then '3.3
                             ctlBackOfficeId.SetTxtBackOfficeId = strLastSelectedBackOfficeIDNonPro '3.3
+                        ElseIf strLastSelectedBackOfficeIDPro.Trim <> fn.EmptyString Then '3.3
+                            ctlBackOfficeId.SetTxtBackOfficeId = strLastSelectedBackOfficeIDPro '3.3
                         Else '3.3
                             ctlBackOfficeId.SetTxtBackOfficeId = fn.EmptyString
 

@@ -95,13 +95,13 @@ Partial Public Class frmFastOrderEntryPanel
             ' any other type throws, and the form closes.
             If DerOrderInfo.Exchange = Constants.General.EX_ZALVITRO AndAlso DerOrderInfo.Market = Constants.General.MKT_DERIVATIVE Then
                 Me.Text = DerOrderInfo.Exchange & HIPHON & DerOrderInfo.ContractInfo.InstrumentName & HIPHON & DerOrderInfo.ContractInfo.Name & SPACE & DirectCast(pobjDerOrderInfo.ContractInfo, Utilities.ZALVITROContract).Field3 & HIPHON & DerOrderInfo.ContractInfo.DisplayExpiryDate & HIPHON & IIf(DerOrderInfo.ContractInfo.StrikePrice > 0, DerOrderInfo.ContractInfo.StrikePrice, "") & _
-                    IIf(Not (DerOrderInfo.ContractInfo.OptionType = NON_OPTION_TYPE) OrElse Not String.IsNullOrEmpty(DerOrderInfo.ContractInfo.OptionType), DerOrderInfo.ContractInfo.OptionType, "")
+                    IIf(Not (DerOrderInfo.ContractInfo.OptionType = NON_OPTION_TYPE) AndAlso Not String.IsNullOrEmpty(DerOrderInfo.ContractInfo.OptionType), DerOrderInfo.ContractInfo.OptionType, "")
             Else
                 ' MCX options with a strike of zero or below and NegativeFlag 2 still show the
                 ' strike in the title. IIf always evaluates both of its branches.
                 Me.Text = DerOrderInfo.Exchange & HIPHON & DerOrderInfo.ContractInfo.InstrumentName & HIPHON & DerOrderInfo.ContractInfo.Name & HIPHON & DerOrderInfo.ContractInfo.DisplayExpiryDate & HIPHON & _
                           IIf((DerOrderInfo.ContractInfo.StrikePrice > 0 OrElse (DerOrderInfo.ContractInfo.ExchangeId = Constants.General.EX_MCX_VALUE AndAlso DerOrderInfo.ContractInfo.InstrumentName.Contains("OPT") AndAlso DerOrderInfo.ContractInfo.StrikePrice <= 0 AndAlso DerOrderInfo.ContractInfo.NegativeFlag = 2)), DerOrderInfo.ContractInfo.StrikePrice, "") & _
-                          IIf(Not (DerOrderInfo.ContractInfo.OptionType = NON_OPTION_TYPE) OrElse Not String.IsNullOrEmpty(DerOrderInfo.ContractInfo.OptionType), DerOrderInfo.ContractInfo.OptionType, "")
+                          IIf(Not (DerOrderInfo.ContractInfo.OptionType = NON_OPTION_TYPE) AndAlso Not String.IsNullOrEmpty(DerOrderInfo.ContractInfo.OptionType), DerOrderInfo.ContractInfo.OptionType, "")
 
             End If
 

@@ -224,7 +224,7 @@ Partial Public Class frmFastOrderEntryPanel
         If (strlocalvariable.Trim = NA) Then
             strlocalvariable = ALL
         End If
-        If (IsNumeric(strlocalvariable)) AndAlso (CLng(strlocalvariable) > 0) Then
+        If (IsNumeric(strlocalvariable)) AndAlso (CLng(strlocalvariable) > 0) AndAlso IsNumeric(fastInstrument.Price) Then
             ' The order value is in rupees and rounded to a whole number. Example: a price of
             ' 12.50 and a volume of 100 give 1250, which a limit of 1000 rejects.
             lngOrderValue = CLng(CDbl(fastInstrument.Price) * CLng(fastInstrument.Volume))
@@ -362,7 +362,7 @@ Partial Public Class frmFastOrderEntryPanel
         ''For Rupee,for limit price tick size will be 1 paisa rather than that of 0.01 paisa
         If ((intCurrentExchange = EX_NSE_VALUE) OrElse (intCurrentExchange = EX_NCDEX_VALUE) OrElse (intCurrentExchange = EX_NMCE_VALUE) OrElse (intCurrentExchange = EX_ZALVITRO_VALUE)) OrElse (intCurrentExchange = EX_USE_VALUE) Then
             ' The price is turned into whole units before the Mod against TickSize: 7 decimals for
-            ' currency, 4 for ZALVITRO commodities and 2 otherwise. Example: 100.03 becomes 10003, and
+            ' currency, 4 for ZALVITRO and NSE commodities and 2 otherwise. Example: 100.03 becomes 10003, and
             ' with a tick of 5 the remainder is 3, so it is rejected. A blank or zero price is not
             ' tick-checked.
             If ((fastInstrument.Price.Length > 0) AndAlso (CDbl(fastInstrument.Price.Trim()) > 0)) Then
@@ -374,7 +374,7 @@ Partial Public Class frmFastOrderEntryPanel
 
                         Return False
                     End If
-                ElseIf (intCurrentExchange = EX_ZALVITRO_VALUE) AndAlso (intCurrentMarket = MKT_COMMODITIES_VALUE) Then
+                ElseIf ((intCurrentExchange = EX_ZALVITRO_VALUE) OrElse (intCurrentExchange = EX_NSE_VALUE)) AndAlso (intCurrentMarket = MKT_COMMODITIES_VALUE) Then
                     If ((CLng(UtilityValidateChar.ShiftDecimalInText(fastInstrument.Price, 4)) Mod fastInstrument.SecurityInfo.TickSize) <> 0) Then
                         strError = "Price is not in multiple of " & CType(fastInstrument.SecurityInfo.TickSize / (10 ^ 4), String) & "." 'lesser value of tick size is 0.0001 rupees
                         pstrError = strError

@@ -40,7 +40,7 @@ Partial Public Class frmFastOrderEntryPanel
                 If BOLT.IsHTTPConnection Then
                     ' The result of this send comes back through OrderCashResponseCallbackHTTP,
                     ' not through a return value.
-                    BOLT.SendHTTPRequest(OrderConstants.URL_ADD_ORDER, GetNamesCash(), GetValuesCash(), False, OrderCashResponseCallbackHTTP, False, GeneralConstants.EMPTY)
+                    BOLT.SendHTTPRequest(If(mode = BuySellCashControl.MODES.Edit, OrderConstants.URL_EDIT_ORDER, OrderConstants.URL_ADD_ORDER), GetNamesCash(), GetValuesCash(), False, OrderCashResponseCallbackHTTP, False, GeneralConstants.EMPTY)
                     If Not BOLT.IsRemarksMandatory AndAlso mode = BuySellCashControl.MODES.Add Then
                         ResetNRD()
                         Return
@@ -124,7 +124,7 @@ Partial Public Class frmFastOrderEntryPanel
 
                     If ucBackofficeAvailable Then
                         If Not String.IsNullOrEmpty(parameters(24).Trim()) Then
-                            bsystemBackOfficeID = CBool(parameters(24).Trim())
+                            bsystemBackOfficeID = parameters(24).Trim()
                         End If
                     End If
 
@@ -308,9 +308,9 @@ Partial Public Class frmFastOrderEntryPanel
                                         End If
                                     End If
                                 Else
-                                    ' And binds tighter than OrElse, so this reads (numeric and >
-                                    ' 0) or (< 0 and negatives allowed).
-                                    If IsNumeric(ContractInfo_Renamed.Price) AndAlso CDbl(ContractInfo_Renamed.Price) > 0 OrElse (CDbl(ContractInfo_Renamed.Price) < 0 AndAlso ContractInfo_Renamed.ContractInfo IsNot Nothing AndAlso ContractInfo_Renamed.ContractInfo.NegativeFlag = GeneralConstants.YES) Then
+                                    ' The price must be numeric and either > 0, or < 0 with
+                                    ' negatives allowed.
+                                    If IsNumeric(ContractInfo_Renamed.Price) AndAlso (CDbl(ContractInfo_Renamed.Price) > 0 OrElse (CDbl(ContractInfo_Renamed.Price) < 0 AndAlso ContractInfo_Renamed.ContractInfo IsNot Nothing AndAlso ContractInfo_Renamed.ContractInfo.NegativeFlag = GeneralConstants.YES)) Then
                                         txtPrice.Text = ContractInfo_Renamed.Price
                                     Else
 
@@ -396,7 +396,7 @@ Partial Public Class frmFastOrderEntryPanel
                                             q = q + (decimals - incre)
                                         End If
 
-                                    Else
+                                    ElseIf q = 0 Then
                                         q = txtLongQty.Text
                                     End If
                                     txtComboQty.Text = q

@@ -361,7 +361,7 @@ Partial Public Class BuySellFuturesControl
                         Else
                             intDisclosedQty = intDisclosedQty + (intBoardLotQuantity - intRemainder)
                         End If
-                    Else
+                    ElseIf intDisclosedQty = 0 Then
                         intDisclosedQty = CInt(txtQty.Text)
                     End If
                     If intDisclosedQty > 0 Then

@@ -147,7 +147,7 @@ Partial Public Class frmFastOrderEntryPanel
         End If
 
         If IsNumeric(strFieldLogicResult) Then
-            If CLng(strFieldLogicResult) > 0 Then
+            If CLng(strFieldLogicResult) > 0 AndAlso IsNumeric(m_objOrdInfo.Price) Then
                 ' The product is rounded into a Long. Example: a price of 101.25 and a volume of
                 ' 40 give 4050. Unlike the other checks, no field is focused on failure.
                 lngOrderValue = CDbl(m_objOrdInfo.Price) * CLng(m_objOrdInfo.Volume)
@@ -310,7 +310,7 @@ Partial Public Class frmFastOrderEntryPanel
                         txtPriceButtonsDTF.Focus()
                         Return False
                     End If
-                ElseIf (m_intExchangeType = General.EX_ZALVITRO_VALUE) AndAlso m_strMarketType = General.MKT_COMMODITIES_VALUE Then
+                ElseIf (m_intExchangeType = General.EX_ZALVITRO_VALUE OrElse m_intExchangeType = General.EX_NSE_VALUE) AndAlso m_strMarketType = General.MKT_COMMODITIES_VALUE Then
                     If (CLng(ShiftDecimalInText(m_objOrdInfo.Price, 4)) Mod m_objOrdInfo.ContractInfo.TickSize) <> 0 Then
                         strValResult = FastOrderEntryMessages.TickSizePrefex & m_objOrdInfo.ContractInfo.TickSize / (10 ^ 4) & FastOrderEntryMessages.TickSizeSuffix
                         pstrError = strValResult

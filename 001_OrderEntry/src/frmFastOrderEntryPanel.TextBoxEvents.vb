@@ -55,7 +55,7 @@ Partial Public Class frmFastOrderEntryPanel
                                 End If
                             End If
                         End If
-                        If Not (txtPrice.Text.Trim.Length <> 0 AndAlso txtPrice.Text.Trim <> CurrencyPrice) OrElse (txtPrice.Text.Trim.Length > 0 OrElse (Not txtPrice.Text.Trim = GetBlankPrice()) AndAlso Math.Abs(CDbl(txtPrice.Text.Trim)) = 0) Then
+                        If Not (txtPrice.Text.Trim.Length <> 0 AndAlso txtPrice.Text.Trim <> CurrencyPrice) OrElse (txtPrice.Text.Trim.Length > 0 AndAlso (Not txtPrice.Text.Trim = GetBlankPrice()) AndAlso Math.Abs(CDbl(txtPrice.Text.Trim)) = 0) Then
                             If cmbOType.Text = Constants.General.ORDER_TYPE_STOPLOSS_NONCONV OrElse cmbOType.Text = Constants.General.ORDER_TYPE_SL Then
                                 lblTriggerPrice.Text = ""
                             Else
@@ -287,6 +287,7 @@ Partial Public Class frmFastOrderEntryPanel
                             End If
                         Else
                             Dim intposition As Integer = txtPrice.Text.IndexOf(Constants.General.EOD_DECIMAL_CHAR)
+                            If intposition < 0 Then intposition = txtPrice.Text.Length
                             If KeyMapSettings.COSymbolLength > _DerivativesOrderInfo.ContractInfo.DecimalLocator Then
                                 txtPrice.Select(intposition - _DerivativesOrderInfo.ContractInfo.DecimalLocator, _DerivativesOrderInfo.ContractInfo.DecimalLocator)
                             Else
@@ -357,7 +358,7 @@ Partial Public Class frmFastOrderEntryPanel
             If doubleTickSize > 0 AndAlso e.KeyCode = Keys.Down AndAlso (e.Modifiers = Keys.Control OrElse e.Modifiers = Keys.ControlKey) Then
                 ' Ctrl+Down leaves a price of exactly one tick unchanged, except in currency.
                 If Not doublePriceVal = doubleTickSize OrElse isCurrency Then
-                    If CDbl(symbolname) > 6 Then
+                    If symbolname.Length > 6 Then
                         txtPriceVal.Text = doublePriceVal - (doubleTickSize * 4)
                     Else
                         If doublePriceVal - (doubleTickSize * 4) > 0 Then
@@ -374,7 +375,7 @@ Partial Public Class frmFastOrderEntryPanel
                 ' Substring requires symbolname to have at least 3 characters. This branch does
                 ' not set textEventAllow, so the decimal padding below is skipped.
                 If _Market = Constants.General.MKT_DERIVATIVE_VALUE AndAlso _ExchangeId = Constants.General.EX_ZALVITRO_VALUE AndAlso symbolname.Substring(symbolname.Length - 3) = Constants.General.PE_OPTION_FULLFORM Then
-                    If CDbl(symbolname) > 6 Then
+                    If symbolname.Length > 6 Then
                         txtPriceVal.Text = doublePriceVal - doubleTickSize
                     End If
 

@@ -286,7 +286,8 @@ Public Class frmFloatingOrder
         Try
             Me.ctlBuySellControl.Visible = True
             Me.ctlBuySellControl.AddOrder(pobjOrdersDetails)
-        Catch
+        Catch ex As Exception
+            Infrastructure.Logger.WriteLog(BOLTPlusWS.HelperFunctions.Exception + ex.StackTrace + ex.Message)
         End Try
         ctlBuySellControl.ResumeLayout()
         Try
@@ -319,9 +320,10 @@ Public Class frmFloatingOrder
         Try
             Me.ctlBuySellControl.Visible = True
             Me.ctlBuySellControl.EditOrder(pobjOrderInfo)
-            ctlBuySellControl.ResumeLayout()
-        Catch
+        Catch ex As Exception
+            Infrastructure.Logger.WriteLog(BOLTPlusWS.HelperFunctions.Exception + ex.StackTrace + ex.Message)
         End Try
+        ctlBuySellControl.ResumeLayout()
     End Sub
 
     Public Sub SetFocusToControl()
@@ -338,7 +340,10 @@ Public Class frmFloatingOrder
         Me.SuspendLayout()
         e.Cancel = True
         'Call the Method that has the code to Hide the form
-        ctlBuySellControl.BeginInvoke(DirectCast(Sub() Me.Visible = False, MethodInvoker))
+        ctlBuySellControl.BeginInvoke(DirectCast(Sub()
+                                                     Me.Visible = False
+                                                     Me.ResumeLayout()
+                                                 End Sub, MethodInvoker))
         ' The option chain and snap quote windows get focus back directly and skip the MDI child
         ' and main window handling below.
         Select Case mstrActiveWindow

@@ -219,7 +219,7 @@ Partial Public Class frmBasketTradeDetail
                     objBasketInfo.lobjIScript = FasTrade.ScriptMaster.GetScriptByToken(1, CLng(strToken), 1, True)
                     ' The key is token plus CST_SYMBOL_SERIES, so two rows with the same token
                     ' count as duplicates.
-                    If Not objBasketInfo Is Nothing AndAlso Not objBasketOrderInfo.ContainsKey(strToken & CST_SYMBOL_SERIES) Then
+                    If Not objBasketInfo.lobjIScript Is Nothing AndAlso Not objBasketOrderInfo.ContainsKey(strToken & CST_SYMBOL_SERIES) Then
                         objBasketInfo.lintQty = CInt(Me.lsvTradeDetails.GetItemAt(intCount1, Me.lsvTradeDetails.GetColumnIndex(My.Resources.FontParagraphResource.StrQty)))
 
                         Dim lstrBuySell As String = Me.lsvTradeDetails.GetItemAt(intCount1, Me.lsvTradeDetails.GetColumnIndex(My.Resources.FonttableResource.strBuySell))
@@ -388,8 +388,8 @@ Partial Public Class frmBasketTradeDetail
                 If intCount = 0 Then
                     strValue(2) = order.Value.lobjIScript.Id   'Id
                     ' The script must be a ZALVITROSecurity here and in the packed string below. A
-                    ' failed cast jumps to the Catch, which logs it and returns the array as
-                    ' filled so far.
+                    ' failed cast jumps to the Catch, which logs it, tells the user and stops the
+                    ' request.
                     strValue(39) = CType(order.Value.lobjIScript, ZALVITROSecurity).Token 'ZALVITRO Token
                     strValue(3) = My.Resources.FontParagraphResource.strNblank  'NseToken 
                     strValue(6) = ParamNull ' ins type
@@ -450,6 +450,8 @@ Partial Public Class frmBasketTradeDetail
             strValue(42) = CStr(CNULL)
         Catch ex As Exception
             Logger.WriteLog(My.Resources.FontResource.strErrorWhileSettingValueOfOrder & ex.Message)
+            FasTrade.ShowMessageBox(Me, My.Resources.FontResource.strError & ex.Message, FasTrade.ApplicationTitle, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Throw
         End Try
         Return strValue
     End Function

@@ -72,6 +72,8 @@ Public Class frmListBSEEGRAuction
             Return True
         Catch ex As Exception
             Logger.WriteLog(TextConstants.__TEXT_ERROR_IN_BUSINESSRESPONSE + ex.Message)
+            Cursor = Cursors.Default
+            EnableDisableButtons(True)
             Return False
         End Try
     End Function
@@ -195,7 +197,7 @@ Public Class frmListBSEEGRAuction
     Private Sub cboExchanges_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cboExchanges.SelectedIndexChanged
         ' Changes the exchange and grid layout only; the list is not refreshed until Find is
         ' pressed.
-        m_ExchangeId = BOLT.MyGlobal.myUtilsEMS.GetExchangeId(cboExchanges.SelectedText)
+        m_ExchangeId = BOLT.MyGlobal.myUtilsEMS.GetExchangeId(cboExchanges.Text)
         SetListViewScreenId()
     End Sub
 

@@ -53,12 +53,12 @@ Partial Public Class frmListBankTransactions
 #Region "Totals"
 
     ''' <summary>
-    ''' Shared, so every open instance of this form reads and changes the same totals. Paths that
+    ''' Held per instance, so each open form reads and changes only its own totals. Paths that
     ''' apply CInt need them within Int32.
     ''' </summary>
-    Private Shared _totalCreditAmount As Long
-    Private Shared _totalDebitAmount As Long
-    Private Shared _totalGrossAmount As Decimal
+    Private _totalCreditAmount As Long
+    Private _totalDebitAmount As Long
+    Private _totalGrossAmount As Decimal
 
 #End Region
 
@@ -124,13 +124,16 @@ Partial Public Class frmListBankTransactions
                                             debitCreditRecord.records(1) = record.getRecord(1)
                                             debitCreditRecord.records(5) = debitCreditRecord.records(2)
                                             ' IIf evaluates both branches. A missing field gives
-                                            ' 0. A non-numeric value throws, and the empty Catch
-                                            ' leaves that total and the ones after it at their
-                                            ' previous values.
+                                            ' 0. A non-numeric value throws, and the Catch logs it
+                                            ' and sets all three totals to 0.
                                             _totalCreditAmount = IIf(debitCreditRecord.getFieldByName(5, crFormBankCRAmx, 1) <> EMPTY_STRING, debitCreditRecord.getFieldByName(5, crFormBankCRAmx, 1), 0)
                                             _totalDebitAmount = IIf(debitCreditRecord.getFieldByName(5, crFormBankDRAmx, 1) <> EMPTY_STRING, debitCreditRecord.getFieldByName(5, crFormBankDRAmx, 1), 0)
                                             _totalGrossAmount = IIf(debitCreditRecord.getFieldByName(5, TOTAL_GROSS_QUANTITY, 1) <> EMPTY_STRING, debitCreditRecord.getFieldByName(5, TOTAL_GROSS_QUANTITY, 1), 0)
                                         Catch ex As Exception
+                                            _totalCreditAmount = 0
+                                            _totalDebitAmount = 0
+                                            _totalGrossAmount = 0
+                                            Logger.WriteLog("frmListBankTransactions : Totals could not be read : " & ex.Message)
                                         End Try
 
                                     End If
@@ -186,7 +189,11 @@ Partial Public Class frmListBankTransactions
                                             index = itemCollection(itemPos)
                                             If orderCanceled.Length > 0 AndAlso index > 0 Then
                                                 If IsClearQtyAndNet Then
+                                                    grdList.DecrementRecordCount()
                                                     grdList.RemoveObjectAt(index)
+                                                    For laterPos As Integer = itemPos + 1 To itemCollection.Length - 1
+                                                        If itemCollection(laterPos) > index Then itemCollection(laterPos) -= 1
+                                                    Next
                                                     isAddNewRecord = False
                                                 Else
                                                     isAddNewRecord = True
@@ -291,7 +298,8 @@ Partial Public Class frmListBankTransactions
                                         End If
                                     End If
                                 Catch ex As Exception
-
+                                    Logger.WriteLog("FRM refresh Item Exception : " & ex.Message)
+                                    Logger.WriteLog("FRM refresh Item Exception : " & ex.StackTrace)
                                 End Try
                             End If
                         End If
@@ -404,15 +412,15 @@ Partial Public Class frmListBankTransactions
                                                     End If
 
                                                     ' The gross total falls by the trade's gross amount.
-                                                    ' A negative result sets the total to the trade's
-                                                    ' gross amount, not to 0. Example: 1000 minus 300
-                                                    ' gives 700, and 200 minus 300 gives 300.
+                                                    ' A negative result floors the total at 0.
+                                                    ' Example: 1000 minus 300 gives 700, and 200 minus
+                                                    ' 300 gives 0.
                                                     If ModifiedGrossValue.Trim.Length > 0 AndAlso IsNumeric(ModifiedGrossValue) AndAlso transactionNumberString.Trim.Length > 0 AndAlso IsNumeric(transactionNumberString) Then
                                                         ModifiedGrossValue = CInt(ModifiedGrossValue) - CInt(transactionNumberString)
                                                         If ModifiedGrossValue > 0 Then
                                                             _totalGrossAmount = ModifiedGrossValue
                                                         ElseIf ModifiedGrossValue < 0 Then
-                                                            _totalGrossAmount = transactionNumberString
+                                                            _totalGrossAmount = 0
                                                         Else
                                                             _totalGrossAmount = 0
                                                         End If
@@ -454,7 +462,7 @@ Partial Public Class frmListBankTransactions
                                                         End If
                                                     End If
 
-                                                    ' On removal a negative result floors at 0, unlike
+                                                    ' On removal a negative result floors at 0, as in
                                                     ' the update branch above.
                                                     If ModifiedGrossValue.Trim.Length > 0 AndAlso IsNumeric(ModifiedGrossValue) AndAlso transactionNumberString.Trim.Length > 0 AndAlso IsNumeric(transactionNumberString) Then
                                                         ModifiedGrossValue = CInt(ModifiedGrossValue) - CInt(transactionNumberString)
@@ -503,12 +511,15 @@ Partial Public Class frmListBankTransactions
                                     ElseIf OrderObject.getField(0, 1) = ORDER_PRICE_CONFIRMATION Then
                                         If _orderStatusIndex > -1 Then grdList.SetModifiedValueToRecord(OrderObject.getField(0, _headerPositions(POSITION_7.ToUpper)), index, _orderStatusIndex, False, True)
                                         If _modifiedValueQuantityIndex > -1 Then grdList.SetModifiedValueToRecord(OrderObject.getField(0, _headerPositions(POSITION_4.ToUpper)), index, _modifiedValueQuantityIndex, False, True)
+                                        Dim previousGross As String = EMPTY_STRING
+                                        If _grossQuantityIndex > -1 Then previousGross = grdList.GetItemAt(index, _grossQuantityIndex)
                                         If _grossQuantityIndex > -1 Then grdList.SetModifiedValueToRecord(OrderObject.getField(0, _headerPositions(TOTAL_GROSS_QUANTITY.ToUpper)), index, _grossQuantityIndex, False, True)
 
                                         grdList.RefreshRow(index)
-                                        ' The price confirmation's gross value is added to the
-                                        ' running total, so each confirmation for the same row
-                                        ' adds again.
+                                        ' The row's previous gross value is taken off the running
+                                        ' total and the confirmation's gross value is added, so a
+                                        ' later confirmation for the same row replaces its share.
+                                        If previousGross IsNot Nothing AndAlso previousGross.Trim.Length > 0 AndAlso IsNumeric(previousGross) Then _totalGrossAmount = _totalGrossAmount - CDec(previousGross)
                                         _totalGrossAmount = _totalGrossAmount + OrderObject.getField(0, _headerPositions(TOTAL_GROSS_QUANTITY.ToUpper))
                                         lblGrossQuantity.Text = LBL_GROSS_QUANTITY & _totalGrossAmount.ToString
                                     End If

@@ -107,9 +107,10 @@ Partial Public Class frmListBankTransactions
             End SyncLock
             Return strbuf.ToString()
         Catch ex As Exception
+            Throw
         End Try
-        ' On any failure the base condition is empty, and GetWhereClauseForZALRORO then returns only
-        ' the user's filters.
+        ' Failures are passed on to the caller, so the base condition is never left out of the
+        ' user's filters.
         Return ""
     End Function
 
@@ -506,7 +507,8 @@ Partial Public Class frmListBankTransactions
             End If
             Return strbuf.ToString()
         Catch ex As Exception
-            ' Any exception gives an empty condition, which places no limit on the rows returned.
+            ' Any exception is passed on to the caller instead of yielding an unrestricted condition.
+            Throw
             Return ""
         End Try
     End Function

@@ -6,9 +6,11 @@ Partial Public Class frmListBankTransactions
     Private mblnMinimizeRequested As Boolean
 
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
-        ' Base handling runs first, so the Return and cases below only add behaviour and never
-        ' hold back default processing.
-        MyBase.WndProc(m)
+        ' Base handling runs first, except for a press on the close button, which is handled only
+        ' below; otherwise the Return and cases below only add behaviour.
+        If Not (m.Msg = 161 AndAlso m.WParam = New IntPtr(20)) Then
+            MyBase.WndProc(m)
+        End If
         Select Case m.Msg
             Case 274
                 ' The flag is cleared by the next 161 message, so it affects only that one.

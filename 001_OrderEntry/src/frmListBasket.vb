@@ -156,7 +156,7 @@ Public Class frmListBasket
                 ' Row 0 holds the request status. Basket rows start at index 1, and rows whose
                 ' first field is empty are skipped.
                 If recBasket.getField(0, 0) = General.RequestSuccess Then
-                    If recBasket.numberOfRecords() > 5 Then
+                    If recBasket.numberOfRecords() > 1 Then
                         For i As Integer = 1 To recBasket.records.Length - 1
                             If Not String.IsNullOrEmpty(recBasket.records(i)(0).ToString()) Then
                                 defaultBasketManagerBuffer.Rows.Add(New Object() {recBasket.getField(i, 0).ToString(), recBasket.getField(i, 1).ToString(), recBasket.getField(i, 2).ToString()})

@@ -42,14 +42,14 @@ Public Class frmListFormula
     Private Sub frmListFormula_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.AcceptButton = cmdFind
 
-        ' LoginDetails and FetchNSaveToZALRORO must be set before the PerformClick below, because the
+        ' LoginDetails and FetchNSaveToZALRORO must be set before the Find call below, because the
         ' first Find reads them.
         ctlBackOfficeId.LoginDetails = LoginDetails
         ctlInheritedList.ScreenId = ScreenConstants.SCREEN_LIST_FORMULA
         ctlInheritedList.FetchNSaveToZALRORO = FetchNSaveValueToZALRORO
         AddHandler ctlInheritedList.GetColumnProperties, AddressOf GenerateColumnProperties
         ctlBackOfficeId.Focus()
-        cmdFind.PerformClick()
+        cmdFind_Click(cmdFind, EventArgs.Empty)
         InheritFormsFonts(pnlSearch, 8.25D)
 
     End Sub
@@ -216,7 +216,7 @@ Public Class frmListFormula
                 sbSearchCriteria.Append(LocalDbUtility.GetSQLStringValue(strMyValue(0).Trim.ToUpper))
             End If
             If strMyValue(1).Trim <> "" And strMyValue(1).Trim <> "Screen_List_Formula" Then
-                If sbSearchCriteria.Length > 0 Then sbSearchCriteria.Append(" AND")
+                If sbSearchCriteria.Length > 0 Then sbSearchCriteria.Append(" AND ")
                 sbSearchCriteria.Append(strMyField(1))
                 sbSearchCriteria.Append(" = ")
                 sbSearchCriteria.Append(LocalDbUtility.GetSQLStringValue(strMyValue(1).Trim.ToUpper))
@@ -254,9 +254,9 @@ Public Class frmListFormula
                 frmMultiLeg.FormulaCollection = colFormulas
             End If
             frmMultiLeg.dctFormulaColl = dctFormula
-            frmMultiLeg.ShowDialog()
             AddHandler frmMultiLeg.SaveLocal, AddressOf SaveData
             AddHandler frmMultiLeg.Cancel, AddressOf ClearDataFromPanel
+            frmMultiLeg.ShowDialog()
         Catch ex As Exception
             MyMessage.Show(ex.Message, AppName, Text, CustomDialogIcons.Stop)
         End Try
@@ -283,9 +283,9 @@ Public Class frmListFormula
                     frmMultiLeg.FormulaCollection = colFormulas
                 End If
                 frmMultiLeg.dctFormulaColl = dctFormula
-                frmMultiLeg.ShowDialog()
                 AddHandler frmMultiLeg.SaveLocal, AddressOf SaveData
                 AddHandler frmMultiLeg.Cancel, AddressOf ClearDataFromPanel
+                frmMultiLeg.ShowDialog()
             Else
                 MyMessage.Show("Please select a row.", AppName, Text, CustomDialogIcons.Information)
             End If
@@ -325,7 +325,8 @@ Public Class frmListFormula
             ' threw, so one dialog fires them at most once.
             RefreshList()
         Catch ex As Exception
-            WriteLog("Error: Save data. ")
+            WriteLog("Error: Save data. " & ex.Message)
+            MyMessage.Show("Error: Unable to save record. " & ex.Message, AppName, Text, CustomDialogIcons.Stop)
         End Try
         RemoveHandler frmMultiLeg.SaveLocal, AddressOf SaveData
         RemoveHandler frmMultiLeg.Cancel, AddressOf ClearDataFromPanel
@@ -374,9 +375,9 @@ Public Class frmListFormula
                 Cursor = Cursors.WaitCursor
                 If ctlInheritedList.SelectedItems.Count > 0 Then
                     strMyField(0) = Formula.f_Id
-                    ' Takes the Id from column 0 of the first selected row. Convert.ToInt16 limits
-                    ' it to -32768..32767; a larger value throws into the outer Catch.
-                    strMyValue(0) = CInt(Convert.ToInt16(ctlInheritedList.Items(ctlInheritedList.SelectedIndices.Item(0)).SubItems(0).Text))
+                    ' Takes the Id from column 0 of the first selected row. A non-numeric value
+                    ' throws into the outer Catch.
+                    strMyValue(0) = CInt(Convert.ToInt32(ctlInheritedList.Items(ctlInheritedList.SelectedIndices.Item(0)).SubItems(0).Text))
                     ' Called without a callback, so the response comes back here synchronously.
                     Dim strResponse As String = RequestData(UserConstants.URL_DELETE_Formula, strMyField, strMyValue, False, Nothing, False, "")
                     Dim objRecord As New RecordSplitter.RecordHelper(strResponse)

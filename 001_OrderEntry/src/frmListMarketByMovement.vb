@@ -117,8 +117,9 @@ Public Class frmListMarketByMovement
     ''' reply arrives.
     ''' </summary>
     Public Sub FillListView()
-        If Not IsNumeric(cmbinterval.Text) Then
+        If Not IsNumeric(cmbinterval.Text) AndAlso Not cmbinterval.Items.Contains(cmbinterval.Text) Then
             CommonDialog.MyMessage.Show(str_INTERVAL_POSITIVE_INTEGER_ERROR, gconnConnection, Me.Text, CommonDialog.CustomDialogIcons.Information)
+            Exit Sub
         End If
         Dim strColumns(8) As String
         Dim strValues(8) As String
@@ -170,8 +171,9 @@ Public Class frmListMarketByMovement
     Public Sub FillListViewfromcontractselecttor()
         Dim objStackTrace As New StackTrace()
         Logger.WriteLog(objStackTrace.ToString())
-        If Not IsNumeric(cmbinterval.Text) Then
+        If Not IsNumeric(cmbinterval.Text) AndAlso Not cmbinterval.Items.Contains(cmbinterval.Text) Then
             CommonDialog.MyMessage.Show(str_INTERVAL_POSITIVE_INTEGER_ERROR, gconnConnection, Me.Text, CommonDialog.CustomDialogIcons.Information)
+            Exit Sub
         End If
         Dim strColumns(8) As String
         Dim strValues(8) As String
@@ -262,6 +264,8 @@ Public Class frmListMarketByMovement
             mblnFromAppLoading = False
         Catch ex As Exception
             Logger.WriteLog(MSG_FILL_CONTROL_ERR & ex.Message)
+        Finally
+            mblnFromAppLoading = False
         End Try
         ' Fill the list if on the server side populating..
         btnFind_Click(Nothing, Nothing)
@@ -365,7 +369,7 @@ Public Class frmListMarketByMovement
     ''' </summary>
     Private Sub SetAllColumnsOrder()
         Dim strFileName As String
-        Dim objFile As StreamReader
+        Dim objFile As StreamReader = Nothing
         Dim strLine As String, strRows() As String
         Dim lngX As Boolean
         Dim arrColumns() As String
@@ -381,6 +385,7 @@ Public Class frmListMarketByMovement
                         Dim arrListColumns As New ArrayList
 
                         ctlInheritedList.BeginUpdate()
+                        Try
                         For Each strData As String In strRows
                             arrColumns = strData.Split(","c)
                             ' Entries with fewer than four fields are skipped. The fourth field is
@@ -409,7 +414,9 @@ Public Class frmListMarketByMovement
                                 End If
                             Next
                         Next
-                        ctlInheritedList.EndUpdate()
+                        Finally
+                            ctlInheritedList.EndUpdate()
+                        End Try
                         ' Holds the matched column names in file order, not list order.
                         mstrColumnPosition = CType(arrListColumns.ToArray(GetType(String)), String())
                     End If
@@ -420,10 +427,14 @@ Public Class frmListMarketByMovement
                 ' When the user has no file, a template is copied in and the method runs once
                 ' more. If the copy throws, the catch ends the method, so the second call only
                 ' runs after a successful copy.
-                File.Copy(Application.StartupPath & "_" & "LIST_MARKET_BY_MOVEMENT.txt", strFileName)
+                File.Copy(Application.StartupPath & USR_SYSTEM_CONFIG_DIR & "_" & "LIST_MARKET_BY_MOVEMENT.txt", strFileName)
                 SetAllColumnsOrder()
             End If
         Catch ex As Exception
+        Finally
+            If objFile IsNot Nothing Then
+                objFile.Close()
+            End If
         End Try
     End Sub
 #End Region

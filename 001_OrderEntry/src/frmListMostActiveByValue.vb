@@ -216,7 +216,7 @@ Public Class frmListMostActiveByValue
         Try
             Dim filepath As String = Application.StartupPath + a.fn.큁() + CStr(Constants.General.UserId) + ".txt"
             If IO.File.Exists(filepath) Then
-                Dim sr As New StreamReader(filepath)
+                Using sr As New StreamReader(filepath)
                 Dim cols As String = sr.ReadLine
                 If cols IsNot Nothing Then
                     If cols.Trim <> "" Then
@@ -226,6 +226,7 @@ Public Class frmListMostActiveByValue
                             Dim columnProperty As LV_COLUMN
                             Dim savedcolumns As New ArrayList
                             ctlInheritedList.BeginUpdate()
+                            Try
                             For Each columnsetting As String In columnsettings
                                 Dim items As String() = columnsetting.Split(","c)
                                 If items.Length < 4 Then
@@ -251,15 +252,16 @@ Public Class frmListMostActiveByValue
                                     End If
                                 Next
                             Next
-                            ctlInheritedList.EndUpdate()
+                            Finally
+                                ctlInheritedList.EndUpdate()
+                            End Try
                             ' This ends up holding the names of the matched columns, not their
                             ' widths.
                             hiddencolumnsWidth = CType(savedcolumns.ToArray(GetType(String)), String())
                         End If
                     End If
                 End If
-                sr.Close()
-                sr = Nothing
+                End Using
             Else
                 ' When the per-user file is missing, a default is copied in and the recursive call
                 ' reads it. If the copy throws, the empty catch ends the method, so it recurses at
@@ -446,6 +448,10 @@ Public Class frmListMostActiveByValue
     End Sub
 
     Private Sub SetGridData(ByVal strData As String)
+        If Me.InvokeRequired Then
+            Me.Invoke(New Action(Of String)(AddressOf SetGridData), strData)
+            Return
+        End If
         ' This is a static switch, so it turns off the cross-thread check for every control in the
         ' process, not only on this form. SetGridData runs as the callback of the asynchronous
         ' fetch.

@@ -111,6 +111,7 @@ Partial Public Class frmListNetPosition
         Dim strMktTypeCode As String = ""
         Dim intMktTypeCode As Integer = 0
         Dim intDecimals As Integer = modGlobal.gintDisplayDecimals
+        Dim blnHandlerRemoved As Boolean = False
         Try
             ' A non-numeric LTP returns before any row, field or handler is touched.
             If Not IsNumeric(strLTP) Then Exit Sub
@@ -119,7 +120,7 @@ Partial Public Class frmListNetPosition
             ' While the list is filtered, ListView_ItemsChanged is detached for the row rewrite
             ' and attached again near the end; the two Filtered checks must stay paired or the
             ' handler is lost or added twice.
-            If CType(GetActiveList(), FasTradeListview.ObjectListView).Filtered Then RemoveHandler CType(GetActiveList(), FasTradeListview.ObjectListView).ItemsChanged, AddressOf ListView_ItemsChanged
+            If CType(GetActiveList(), FasTradeListview.ObjectListView).Filtered Then RemoveHandler CType(GetActiveList(), FasTradeListview.ObjectListView).ItemsChanged, AddressOf ListView_ItemsChanged : blnHandlerRemoved = True
             Dim blnNew As Boolean = False
             If blnIsNew Then
                 blnNew = True
@@ -455,13 +456,14 @@ Partial Public Class frmListNetPosition
                     If intRowNo >= 0 AndAlso Not (CType(GetActiveList(), FasTradeListview.ObjectListView).Items.Count < intRowNo) Then GetActiveList().RefreshRow(intRowNo)
                 End If
             End If
-            If CType(GetActiveList(), FasTradeListview.ObjectListView).Filtered Then AddHandler CType(GetActiveList(), FasTradeListview.ObjectListView).ItemsChanged, AddressOf ListView_ItemsChanged
+            If CType(GetActiveList(), FasTradeListview.ObjectListView).Filtered Then AddHandler CType(GetActiveList(), FasTradeListview.ObjectListView).ItemsChanged, AddressOf ListView_ItemsChanged : blnHandlerRemoved = False
             lvwList = Nothing
         Catch ex As Exception
             ' Failures are logged with message and stack trace and not rethrown, so the caller
             ' never sees them.
             Infrastructure.Logger.WriteLog("" & ex.Message.ToString())
             Infrastructure.Logger.WriteLog("" & ex.StackTrace.ToString())
+            If blnHandlerRemoved Then AddHandler CType(GetActiveList(), FasTradeListview.ObjectListView).ItemsChanged, AddressOf ListView_ItemsChanged
         End Try
     End Sub
 

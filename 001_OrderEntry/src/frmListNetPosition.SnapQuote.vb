@@ -96,9 +96,9 @@ Partial Public Class frmListNetPosition
                         'Sometimes last few records in data set is Touchline or details which is not expected when in booster mode for snap
                         intIndexOfRec = 0
                         ' Trailing records are dropped from the loop, e.g. 10 records with the
-                        ' default isModified of 2 scan records 5 to 8; if the count minus
-                        ' isModified is below 5 the loop does not run.
-                        lastRecord = _snapQouteData.numberOfRecords() - isModified
+                        ' default isModified of 2 scan records 5 to 7; if the count minus
+                        ' isModified is below 6 the loop does not run.
+                        lastRecord = _snapQouteData.numberOfRecords() - 1 - isModified
 
 
                         Dim whichRecord As Short
@@ -133,9 +133,9 @@ Partial Public Class frmListNetPosition
 
                             intIndexOfRec = lstWatch.FindTextMatchInRange(strInstrument.ToString, 0, BoltKey, False)
 
-                            ' Only an index above 0 counts as a match, so a key matching row 0
-                            ' goes down the insert path and row 0 is never updated here.
-                            If intIndexOfRec > 0 Then colExists = True
+                            ' Any index of 0 or above counts as a match, so a key matching row 0
+                            ' updates that row.
+                            If intIndexOfRec >= 0 Then colExists = True
 
                             If colExists Then    'if record is found then check for LTQ and LTP
                                 Try
@@ -205,6 +205,7 @@ Partial Public Class frmListNetPosition
                                     _screenSql.ProcessHeaderData(Segment, Nothing)
                                     Dim recHelper As New RecordHelper(_screenSql.FullData)
                                     lstWatch.insertItem(recHelper, 5, Nothing)
+                                    intIndexOfRec = lstWatch.FindTextMatchInRange(strInstrument.ToString, 0, BoltKey, False)
 
                                     BkUpdatingRow()
                                     BkUpdatedRow(intIndexOfRec, False, False)
@@ -241,6 +242,7 @@ Partial Public Class frmListNetPosition
                     End Try
 
                     CType(lstWatch, ListView).EndUpdate()
+                    lstWatch.ResumeLayout()
                     strInstrument = Nothing
                     InstUnqStrBuilder = Nothing
 

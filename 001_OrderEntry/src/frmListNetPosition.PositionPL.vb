@@ -155,7 +155,7 @@ Partial Public Class frmListNetPosition
             If strProductType = "" Then
                 msdValues = ZALRORO.StartOfDayPositions.getSDBSQtyNAmnt(mstrClientId, pstrExchange, pstrMarket, mstrToken, mstrUserId, "")
             Else
-                msdValues = ZALRORO.StartOfDayPositions.getSDBSQtyNAmnt(mstrClientId, pstrExchange, pstrMarket, mstrToken, mstrUserId, "")
+                msdValues = ZALRORO.StartOfDayPositions.getSDBSQtyNAmnt(mstrClientId, pstrExchange, pstrMarket, mstrToken, mstrUserId, strProductType)
             End If
 
             ' A positive net quantity means a carried long position, a negative one a carried
@@ -173,13 +173,14 @@ Partial Public Class frmListNetPosition
             End If
             ' A carried long position (net quantity zero or above) is folded into the buy side
             ' only, and only when today's buy quantity is positive. Otherwise BPL stays 0.
-            ' Example: today 5 bought for 5000, carried net 6 for 6600, giving 11 for 11600, so
+            ' Example: today 5 bought for 5000, carried net 6 for 66000000 (6600 once scaled by
+            ' 0.0001), giving 11 for 11600, so
             ' the derivative BPL is 11600 / 11 ≈ 1054.55.
             If Not mlngSDNetQty < 0 Then
                 If IsNumeric(lngAvgBQty) AndAlso lngAvgBQty > 0 Then
                     lngAvgBQty += mlngSDNetQty
                     If IsNumeric(strBuyAmount) AndAlso CDbl(strBuyAmount) > 0 Then
-                        lngAvgBPrice = CDbl(strBuyAmount) + mdblSDNetAmount
+                        lngAvgBPrice = CDbl(strBuyAmount) + mdblSDNetAmount * 0.0001
                     End If
 
                     ' Derivative averages divide the amount by quantity alone. Every other market
@@ -436,10 +437,11 @@ Partial Public Class frmListNetPosition
                 End If
             End If
 
-            ' If the realised cell is empty or not numeric, CDbl throws here and the Catch ends
-            ' the method. The LTP, unrealised and physical cells are already written by then, but
-            ' both total columns keep their old text.
-            mdblTotalPL = SDAvgPrice + CDbl(strRealizedPL)
+            ' If the realised cell is empty or not numeric, the total is the unrealised P&L alone.
+            mdblTotalPL = SDAvgPrice
+            If IsNumeric(strRealizedPL) Then
+                mdblTotalPL = SDAvgPrice + CDbl(strRealizedPL)
+            End If
 
             If Global.AppCommon.GlobalData.blnSplitIntradayColumns AndAlso pstrExchange = Constants.General.EX_NSE_VALUE AndAlso mintActiveTab = 3 Then
                 If Not mintTotalPLIntradayCol < 0 Then

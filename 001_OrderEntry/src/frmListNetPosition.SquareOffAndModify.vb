@@ -219,6 +219,8 @@ Partial Public Class frmListNetPosition
             EnableControls(True)
         Catch ex As Exception
             Logger.WriteLog(rm.GetString(MsgType_Active.SquareOffOrder) & ex.Message)
+            EnableControls(True)
+            g_maps.DisplayMessage(Me, ex.Message, g_strApplicationPath, Text, MessageBoxIcon.Exclamation)
         End Try
     End Sub
 
@@ -278,11 +280,13 @@ Partial Public Class frmListNetPosition
                     ' A flat position exits silently, with no message and no request.
                     If CInt(NetPositionValue.Trim) = 0 Then Exit Sub
                     Dim objEntertheQuantity As New frmPartialSquareOffQtyForm(CInt(NetPositionValue))
+                    m_iPartialSquareOffQty = 0
                     AddHandler objEntertheQuantity.QtySelected, AddressOf SetQty
                     objEntertheQuantity.ShowDialog()
                     RemoveHandler objEntertheQuantity.QtySelected, AddressOf SetQty
+                    objEntertheQuantity.Dispose()
                     ' If the dialog closes without raising QtySelected, the value stays 0 from the
-                    ' reset after the last request, so this exits without sending.
+                    ' reset before the dialog, so this exits without sending.
                     If m_iPartialSquareOffQty < 1 Then
                         m_iPartialSquareOffQty = 0
                         Exit Sub
@@ -349,6 +353,7 @@ Partial Public Class frmListNetPosition
                             listIndex += 1
                             dataKeys(index + listIndex) = General.positionType & 0
                             dataValues(index + listIndex) = General.newId
+                            listIndex += 1
 
                             out = exchangeId & vbTab & token & vbTab & tradingSymbol
                             requestData = out & PKT_DELIM & requestData

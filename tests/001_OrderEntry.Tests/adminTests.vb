@@ -259,4 +259,35 @@ Public Class adminTests
         Assert.Equal({"Dealers", "Branch Dealers"}, lobjFound)
     End Sub
 
+    ' The messages window of a user (the main window's OpenMessages, which the key map calls) prints
+    ' its whole log: a message with an empty line in it goes on over the next page, as a page of
+    ' two lines holds only the line before the empty one and the empty line.
+    <Fact>
+    Public Sub TheMessagesLogPrintsOnPastAnEmptyLine()
+        Dim lintPages As Integer
+        Using New ProgramRun.StandInSetup()
+            Dim lobjPlayer As New Player(
+                ProgramRun.Menu("OpenMessages"),
+                Function(m)
+                    Dim lfrmMessages As GUI.frmClientMessages = ProgramRun.Open(Of GUI.frmClientMessages)()
+                    If lfrmMessages Is Nothing Then Return False
+                    lfrmMessages.AddMessages("first" & vbCrLf & vbCrLf & "third")
+                    ' The pages as PrintDocument.Print asks them (Mono prints nothing without a printer).
+                    Using lobjPage As New System.Drawing.Bitmap(400, 100), lobjGraphics As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(lobjPage)
+                        Dim lobjMargins As New System.Drawing.Rectangle(0, 0, 400, CInt(Int(2 * lfrmMessages.lstClientMessages.Font.GetHeight(lobjGraphics))))
+                        Dim lobjArgs As System.Drawing.Printing.PrintPageEventArgs
+                        Do
+                            lobjArgs = New System.Drawing.Printing.PrintPageEventArgs(lobjGraphics, lobjMargins, lobjMargins, Nothing)
+                            GetType(System.Drawing.Printing.PrintDocument).GetMethod("OnPrintPage", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(lfrmMessages.mobjPrintDocument, {lobjArgs})
+                            lintPages += 1
+                        Loop While lobjArgs.HasMorePages AndAlso lintPages < 5
+                    End Using
+                    Return True
+                End Function)
+            ProgramRun.LogIn("DEMO", "demo123", False, AddressOf lobjPlayer.Tick)
+            If lobjPlayer.Failure IsNot Nothing Then Throw lobjPlayer.Failure
+        End Using
+        Assert.Equal(2, lintPages)
+    End Sub
+
 End Class

@@ -167,4 +167,21 @@ Public Class infoTests
         Assert.Equal(1, lobjAlert.UserAlertDetails(0).NoOfTimesHit)
     End Sub
 
+    ' An index change alert (at or above 10 per cent) takes the change against the previous close,
+    ' the index less its change: 100 on an index of 1200 is 9.09 per cent and doesn't hit, 100 on
+    ' 1100 is 10 per cent and hits.
+    <Fact>
+    Public Sub AnIndexChangePercentAlertTakesTheChangeAgainstThePreviousClose()
+        Dim lobjAlert As New UserAlert With {.AlertId = 9, .Token = 1, .Count = 1, .Interval = 60, .Symbol = "INDEX"}
+        lobjAlert.UserAlertDetails.Add(New UserAlertDetails With {.AlertID = 9, .PriceType = Constants.UserAlertDetailBean.PRICETYPE_INDEXCHANGE_PERCENTAGE_VALUE,
+                                       .Type = Constants.UserAlertDetailBean.TYPE_GREATER_EQUAL_VALUE, .ValueType = 1, .Value = 100000})
+        Dim lobjThread As New UserAlertThread(lobjAlert)
+        Dim lobjHits As New List(Of String)
+        AddHandler lobjThread.AlertHit, Sub(pstrId, pstrPriceType, pstrType, pstrValueType, pstrValue, pstrValueHit, pstrCount, pstrTimes, pstrLast, pstrRemarks, pstrKey, pstrSymbol) lobjHits.Add(pstrValueHit)
+        lobjThread.CheckValues(lobjAlert.ToString(), "69|1|1200|100")
+        Assert.Empty(lobjHits)
+        lobjThread.CheckValues(lobjAlert.ToString(), "69|1|1100|100")
+        Assert.Equal({"100000"}, lobjHits)
+    End Sub
+
 End Class

@@ -106,4 +106,33 @@ Public Class sess2Tests
         Assert.True(lobjStacked(0).Width > lobjSideBySide(0).Width)
     End Sub
 
+    ' The performance monitor that one About window opened is brought forward, not opened again,
+    ' from a later About window.
+    <Fact>
+    Public Sub AboutOpensThePerformanceMonitorOnlyOnce()
+        Dim lintStep As Integer
+        Dim lintMonitors As Integer
+        Using New ProgramRun.StandInSetup()
+            ProgramRun.LogIn("DEMO", "demo123", False,
+                Function(m, t)
+                    Select Case lintStep
+                        Case 0, 2
+                            Ribbon(m, "mntAbout_Click") : lintStep += 1
+                        Case 1, 3
+                            Dim lobjAbout As frmAbout = Application.OpenForms.OfType(Of frmAbout)().FirstOrDefault(Function(f) f.Visible)
+                            If lobjAbout IsNot Nothing Then
+                                GetType(frmAbout).GetMethod("lblPerformanceMonitor_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(lobjAbout, New Object() {lobjAbout.lblPerformanceMonitor, EventArgs.Empty})
+                                lintStep += 1
+                            End If
+                        Case 4
+                            lintMonitors = Application.OpenForms.OfType(Of frmPerfMon)().Count()
+                            Return True
+                    End Select
+                    Return False
+                End Function)
+        End Using
+        Assert.Equal(4, lintStep)
+        Assert.Equal(1, lintMonitors)
+    End Sub
+
 End Class

@@ -189,6 +189,48 @@ Public Class adminTests
         Assert.Equal(pstrAccount, lstrRead)
     End Sub
 
+    ' The user search, left without a user, clears the account number shown: the next save is a new
+    ' account's and asks for its number, so the account saved before keeps its number.
+    <Fact>
+    Public Sub AnAccountIsNotSavedEmptyAfterTheUserSearch()
+        Dim lstrRead As String = Nothing
+        Dim lobjWindow As Func(Of frmDPAccount) = Function() Application.OpenForms.OfType(Of frmDPAccount)().FirstOrDefault(Function(f) f.Visible)
+        Using New ProgramRun.StandInSetup()
+            Dim lobjPlayer As New Player(
+                ProgramRun.Menu("MaintainDPAccountToolStripMenuItem_Click"),
+                Function(m)
+                    Dim lfrmAccount As frmDPAccount = lobjWindow()
+                    If lfrmAccount Is Nothing Then Return False
+                    Field(Of TextBox)(lfrmAccount, "txtBackOfficeId").Text = "DEMO"
+                    Field(Of ComboBox)(lfrmAccount, "cmbDPs").SelectedIndex = 1
+                    Field(Of TextBox)(lfrmAccount, "txtDPAccountNumber").Text = "IN300001"
+                    Field(Of Button)(lfrmAccount, "btnAction").PerformClick()
+                    Return True
+                End Function,
+                Function(m)
+                    Field(Of Button)(lobjWindow(), "btnFind").PerformClick()
+                    Return True
+                End Function,
+                Function(m)
+                    Dim lfrmSearch As Search.frmUserSearch = Application.OpenForms.OfType(Of Search.frmUserSearch)().FirstOrDefault(Function(f) f.Visible)
+                    If lfrmSearch Is Nothing Then Return False
+                    Field(Of Button)(lfrmSearch, "cmdCancel").PerformClick()
+                    Field(Of Button)(lobjWindow(), "btnAction").PerformClick()
+                    Return True
+                End Function,
+                Function(m)
+                    Dim lfrmAccount As frmDPAccount = lobjWindow()
+                    Field(Of Button)(lfrmAccount, "btnGetAccNo").PerformClick()
+                    lstrRead = Field(Of TextBox)(lfrmAccount, "txtDPAccountNumber").Text
+                    Return True
+                End Function)
+            ProgramRun.LogIn("DEMO", "demo123", False, AddressOf lobjPlayer.Tick)
+            If lobjPlayer.Failure IsNot Nothing Then Throw lobjPlayer.Failure
+            Assert.Contains("Please enter the DP Account Number.", String.Join(" ", lobjPlayer.Messages))
+        End Using
+        Assert.Equal("IN300001", lstrRead)
+    End Sub
+
     ' A role added through the roles window with the actions it allows is found again by its name.
     <Fact>
     Public Sub ARoleAddedIsFoundByItsName()

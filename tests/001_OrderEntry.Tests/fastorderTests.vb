@@ -69,6 +69,23 @@ Public Class fastorderTests
         Assert.Contains(": 1001", lobjMessages(2))
     End Sub
 
+    ' With an order value limit in the order settings (slot 4), an order typed without a price is
+    ' not valued but goes on through the checks, and the refusal of its missing price is shown.
+    <Fact>
+    Public Sub AFastOrderWithoutPriceUnderAValueLimitGetsTheRefusalOfItsPrice()
+        Dim lobjUser As New ProgramRun.User(True)
+        FastBuyFromWatch(lobjUser, "1", "500", Sub(m)
+                                                  For Each larrSettings As String() In modMDI.gstrOrdSettings.Values
+                                                      larrSettings(4) = "1000000"
+                                                  Next
+                                                  m.CMBuyOrder(Nothing)
+                                              End Sub)
+        FastOrder(lobjUser, "10", "", "DEMO")
+        lobjUser.WaitForMessage(1)
+        Dim lobjMessages As List(Of String) = lobjUser.Run()
+        Assert.Contains("A limit order needs a price", lobjMessages(0))
+    End Sub
+
     ' The same for a futures contract of the watch: the derivative set-up of the panel, the order
     ' with the contract's fields, the server's number.
     <Fact>

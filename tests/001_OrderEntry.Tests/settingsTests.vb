@@ -197,15 +197,24 @@ Public Class settingsTests
     End Sub
 
     ' The EGR auction list asks the server for the auctions of its exchange and market when it
-    ' opens, and shows the server's answer (the stand-in runs no auction).
+    ' opens, and shows the server's answer (the stand-in runs no auction); another exchange chosen
+    ' in its list and Find ask for that exchange's auctions.
     <Fact>
     Public Sub TheAuctionListShowsTheServersAnswerForItsExchangeAndMarket()
         Using New ProgramRun.StandInSetup()
             Dim lobjPlayer As New Player()
             lobjPlayer.Step("the ribbon's EGR auctions", ProgramRun.Menu("EGROrderMatching_Click"))
             lobjPlayer.Step("the server's answer over the auction list", Function(m) ProgramRun.Open(Of frmListBSEEGRAuction)() IsNot Nothing AndAlso lobjPlayer.Messages.Count > 0)
+            lobjPlayer.Step("the list's Find for NSE", Function(m)
+                                                           Dim lfrmList As frmListBSEEGRAuction = ProgramRun.Open(Of frmListBSEEGRAuction)()
+                                                           lfrmList.cboExchanges.SelectedItem = Constants.General.EX_NSE
+                                                           lfrmList.cboFind.PerformClick()
+                                                           Return True
+                                                       End Function)
+            lobjPlayer.Step("the server's answer for NSE", Function(m) lobjPlayer.Messages.Count > 1)
             lobjPlayer.Run()
             Assert.Contains(lobjPlayer.Messages, Function(t) t.Contains("No auction runs on exchange " & Constants.General.EX_ZALVITRO_VALUE & ", market " & Constants.General.MKT_EGR_VALUE))
+            Assert.Contains("No auction runs on exchange " & Constants.General.EX_NSE_VALUE & ", market " & Constants.General.MKT_EGR_VALUE, lobjPlayer.Messages(1))
         End Using
     End Sub
 

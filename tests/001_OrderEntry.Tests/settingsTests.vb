@@ -137,6 +137,42 @@ Public Class settingsTests
         End Using
     End Sub
 
+    ' A connection profile kept as Local LAN over multicast (direct broadcast) stays so while the
+    ' user settings, which read the profile, are open and closed.
+    <Fact>
+    Public Sub TheUserSettingsKeepTheProfilesMulticastChoice()
+        Dim lobjShown As New List(Of Boolean)
+        Using New ProgramRun.StandInSetup()
+            Dim lstrSettings As String = IO.Path.Combine(Application.StartupPath, "settings.txt")
+            Dim lstrPorts As String = IO.Path.Combine(Application.StartupPath, "ports.txt")
+            Dim lstrOldSettings As String = IO.File.ReadAllText(lstrSettings)
+            Dim lstrOldPorts As String = IO.File.ReadAllText(lstrPorts)
+            Try
+                IO.File.WriteAllText(lstrSettings, lstrOldSettings.Replace("MULTICAST=N", "MULTICAST=Y"))
+                IO.File.WriteAllText(lstrPorts, lstrOldPorts.Replace("BROADCASTMODE=TCP", "BROADCASTMODE=MULTICAST"))
+                Dim lobjPlayer As New Player()
+                lobjPlayer.Answer = Function(f)
+                                        Dim lfrmSettings As frmUserSettings = TryCast(f, frmUserSettings)
+                                        If lfrmSettings Is Nothing Then Return False
+                                        If lobjShown.Count = 1 Then
+                                            lobjShown.Add(gblnDirectBroadcastConfigured)
+                                            lfrmSettings.BeginInvoke(New System.Action(AddressOf lfrmSettings.butCancel.PerformClick))
+                                        End If
+                                        Return True
+                                    End Function
+                lobjPlayer.Step("the user settings, opened and closed", Function(m)
+                                                                            lobjShown.Add(gblnDirectBroadcastConfigured)
+                                                                            Return ProgramRun.Menu("mntUserSettings_Click")(m)
+                                                                        End Function)
+                lobjPlayer.Run()
+            Finally
+                IO.File.WriteAllText(lstrSettings, lstrOldSettings)
+                IO.File.WriteAllText(lstrPorts, lstrOldPorts)
+            End Try
+        End Using
+        Assert.Equal({True, True}, lobjShown.ToArray())
+    End Sub
+
     ' The deposit list (the ribbon's user deposit, open as the setting of the deposit screens is on)
     ' lists from the server the deposit that the administration added for the account asked for.
     <Fact>

@@ -380,7 +380,7 @@ Public Class OrderSlicingStrategy
 #End Region
     ''' <summary>
     ''' Returns False to end the run loop. While suspended, this call blocks inside Suspend on the
-    ''' strategy thread itself until ResumeThread wakes it.
+    ''' strategy thread itself until ResumeThread or StopThread wakes it.
     ''' </summary>
     Private Function CheckStrategyStatus() As Boolean
         Dim pblnCheck As Boolean = True
@@ -388,7 +388,7 @@ Public Class OrderSlicingStrategy
         If blnSuspendStrategy Then
             If Not thrStrategy Is Nothing Then
                 ' This is the strategy thread suspending itself; nothing after this line runs
-                ' until Resume.
+                ' until ResumeThread or StopThread wakes it.
                 Dim blnSuspendNow As Boolean
                 SyncLock mobjSuspendSync
                     blnSuspendNow = blnSuspendStrategy

@@ -581,12 +581,14 @@ Partial Public Class frmListNetPosition
             End If
             If File.Exists(ncfconfigName) Then
                 Dim config As New StreamReader(ncfconfigName)
+                Try
                 Dim header As String = config.ReadLine()
                 If header IsNot Nothing AndAlso Not header.Trim() = defaultStr Then
                     Dim ncfHeaders As String() = header.Split(New Char() {"|"c})
                     If ncfHeaders.Length > 0 Then
                         Dim namelist As New ArrayList()
                         lstVIEWLIST.BeginUpdate()
+                        Try
 
                         ' Only the first line of the file is read. It holds pipe-separated column
                         ' entries of the form name, order, width, each needing at least four comma
@@ -621,14 +623,18 @@ Partial Public Class frmListNetPosition
 
                             Next
                         Next
-                        lstVIEWLIST.EndUpdate()
+                        Finally
+                            lstVIEWLIST.EndUpdate()
+                        End Try
                         lstVIEWLIST.Refresh()
                         ' columnHdr lists the matched column names in file order.
                         columnHdr = DirectCast(namelist.ToArray(GetType(String)), String())
                     End If
 
                 End If
-                config.Close()
+                Finally
+                    config.Close()
+                End Try
                 config = Nothing
             Else
                 ' When the user file is missing, the default template for this list mode is copied

@@ -193,7 +193,7 @@ Partial Public Class frmListNetPosition
                        cmpMarketSegmentExchangeSymbol.SelectedMarketId,
                        NOT_APPLICABLE_STRING,
                        NOT_APPLICABLE_STRING,
-                       cmpMarketSegmentExchangeSymbol.SelectedSymbol,
+                       cmpMarketSegmentExchangeSymbol.SelectedRepoSymbol,
                        cmpMarketSegmentExchangeSymbol.SelectedSecurityType,
                        cmpMarketSegmentExchangeSymbol.SelectedRepoType,
                        cmpMarketSegmentExchangeSymbol.SelectedMaturityDate,
@@ -293,7 +293,7 @@ Partial Public Class frmListNetPosition
             scrOptionIndex = ScreenConstants.SCREEN_LIST_NETPOSITION_CONSOLIDATED
         End If
         If Not paramValues(0) Is Nothing Then
-            If paramValues(0).Length = 0 Then
+            If paramValues(0).Length = 0 OrElse paramValues(0) = NOT_APPLICABLE_STRING Then
                 paramValues(0) = ExchangeId
             End If
         Else
@@ -318,7 +318,7 @@ Partial Public Class frmListNetPosition
                         _scriptId = res.Id
                     End If
                 End If
-            ElseIf cmpMarketSegmentExchangeSymbol.SelectedMarketId = 0 Then
+            ElseIf cmpMarketSegmentExchangeSymbol.SelectedMarketId = "0" Then
                 _scriptId = NOT_APPLICABLE_STRING_UPPER
 
             Else

@@ -402,7 +402,7 @@ Partial Public Class frmListNetPosition
                     End If
                 ElseIf (pobjScript.MarketId = Constants.General.MKT_EQUITY_VALUE OrElse pobjScript.MarketId = Constants.General.MKT_EGR_VALUE) AndAlso pobjScript.Symbol.Trim().ToUpper <> mstrSubscriptionResponse(2).Trim().ToUpper Then
                     blnResult = True
-                ElseIf pobjScript.Symbol.Trim() <> mstrSubscriptionResponse(2).Trim().ToUpper Then
+                ElseIf pobjScript.Symbol.Trim().ToUpper <> mstrSubscriptionResponse(2).Trim().ToUpper Then
                     blnResult = True
                 End If
             End If

@@ -112,7 +112,7 @@ Partial Public Class frmListNetPosition_TradeWise
                     End If
                 ElseIf dataSB.MarketId = MKT_EQUITY_VALUE AndAlso dataSB.Symbol.Trim.ToUpper <> mstrSearchConditions(2).Trim.ToUpper Then
                     blnRemoveFromList = True
-                ElseIf dataSB.Symbol.Trim <> mstrSearchConditions(2).Trim.ToUpper Then
+                ElseIf dataSB.Symbol.Trim.ToUpper <> mstrSearchConditions(2).Trim.ToUpper Then
                     blnRemoveFromList = True
                 End If
             End If

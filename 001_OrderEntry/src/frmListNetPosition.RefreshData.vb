@@ -55,7 +55,7 @@ Partial Public Class frmListNetPosition
 
     Private mshtTokenPosns As Short
     ''' <summary>
-    ''' Only this flag, not the local match result, is returned by FilterDataRow.
+    ''' FilterDataRow returns its local match result, not this flag.
     ''' </summary>
     Private mblnUpdateRowAtPosition As Boolean
     Private mshtRowUpdateAt As Short
@@ -328,8 +328,8 @@ Partial Public Class frmListNetPosition
 
 #Region "Function FilterDataRow(ByVal pstruniqueKey1 As String)"
     Private Function FilterDataRow(ByVal pstrUniqueKey As String) As Boolean
+        Dim selected As Boolean = False
         Try
-            Dim selected As Boolean = False
             If pstrUniqueKey = FnClFNb() Then Return False
             ' The search covers columns 0 to mshtTokenPosns, and -1 means no match. The index is
             ' converted to Short, so a match beyond row 32767 throws OverflowException, which is
@@ -342,7 +342,7 @@ Partial Public Class frmListNetPosition
         Catch ex As Exception
             Logger.WriteLog(Constants.ErrorMsgConstants.ERRMSG_ROW_NOTFOUND & ex.Message)
         End Try
-        Return mblnUpdateRowAtPosition
+        Return selected
     End Function
 #End Region
 

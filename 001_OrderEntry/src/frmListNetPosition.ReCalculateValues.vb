@@ -109,9 +109,9 @@ Partial Public Class frmListNetPosition
                                     dblFinalNetSellRate = mdblSell_Excercise_Amount / mintSell_Excercise_Qty
                                 End If
                             Else
-                                lngFinalNetQty = mintSell_Excercise_Qty - mintTotal_SD_Net_Qty
+                                lngFinalNetQty = mintSell_Excercise_Qty - Math.Abs(mintTotal_SD_Net_Qty)
                                 If lngFinalNetQty > 0 Then
-                                    dblFinalNetSellRate = (mdblSell_Excercise_Amount - mintTotal_SD_Net_Amount) / lngFinalNetQty
+                                    dblFinalNetSellRate = (mdblSell_Excercise_Amount - Math.Abs(mintTotal_SD_Net_Amount)) / lngFinalNetQty
                                 End If
                                 If mintBuy_Excercise_Qty > 0 Then
                                     dblFinalNetBuyRate = mdblBuy_Excercise_Amount / mintBuy_Excercise_Qty
@@ -162,9 +162,9 @@ Partial Public Class frmListNetPosition
                                     dblFinalNetSellRate = mdblSell_Excercise_Amount / mintSell_Excercise_Qty
                                 End If
                             Else
-                                lngFinalNetQty = mintSell_Excercise_Qty - mintTotal_SD_Net_Qty
+                                lngFinalNetQty = mintSell_Excercise_Qty - Math.Abs(mintTotal_SD_Net_Qty)
                                 If lngFinalNetQty > 0 Then
-                                    dblFinalNetSellRate = (mdblSell_Excercise_Amount - mintTotal_SD_Net_Amount) / lngFinalNetQty
+                                    dblFinalNetSellRate = (mdblSell_Excercise_Amount - Math.Abs(mintTotal_SD_Net_Amount)) / lngFinalNetQty
                                 End If
                                 If mintBuy_Excercise_Qty > 0 Then
                                     dblFinalNetBuyRate = mdblBuy_Excercise_Amount / mintBuy_Excercise_Qty
@@ -193,9 +193,9 @@ Partial Public Class frmListNetPosition
                                 dblFinalNetSellRate = mdblSell_Excercise_Amount / mintSell_Excercise_Qty
                             End If
                         Else
-                            lngFinalNetQty = mintSell_Excercise_Qty - mintTotal_SD_Net_Qty
+                            lngFinalNetQty = mintSell_Excercise_Qty - Math.Abs(mintTotal_SD_Net_Qty)
                             If lngFinalNetQty > 0 Then
-                                dblFinalNetSellRate = (mdblSell_Excercise_Amount - mintTotal_SD_Net_Amount) / lngFinalNetQty
+                                dblFinalNetSellRate = (mdblSell_Excercise_Amount - Math.Abs(mintTotal_SD_Net_Amount)) / lngFinalNetQty
                             End If
                             If mintBuy_Excercise_Qty > 0 Then
                                 dblFinalNetBuyRate = mdblBuy_Excercise_Amount / mintBuy_Excercise_Qty
@@ -232,9 +232,9 @@ Partial Public Class frmListNetPosition
                                 dblFinalNetSellRate = mdblSell_Excercise_Amount / mintSell_Excercise_Qty
                             End If
                         Else
-                            lngFinalNetQty = mintSell_Excercise_Qty - mintTotal_SD_Net_Qty
+                            lngFinalNetQty = mintSell_Excercise_Qty - Math.Abs(mintTotal_SD_Net_Qty)
                             If lngFinalNetQty > 0 Then
-                                dblFinalNetSellRate = (mdblSell_Excercise_Amount - mintTotal_SD_Net_Amount) / lngFinalNetQty
+                                dblFinalNetSellRate = (mdblSell_Excercise_Amount - Math.Abs(mintTotal_SD_Net_Amount)) / lngFinalNetQty
                             End If
                             If mintBuy_Excercise_Qty > 0 Then
                                 dblFinalNetBuyRate = mdblBuy_Excercise_Amount / mintBuy_Excercise_Qty
@@ -269,9 +269,9 @@ Partial Public Class frmListNetPosition
                                 dblFinalNetSellRate = mdblSell_Excercise_Amount / mintSell_Excercise_Qty
                             End If
                         Else
-                            lngFinalNetQty = mintSell_Excercise_Qty - mintTotal_SD_Net_Qty
+                            lngFinalNetQty = mintSell_Excercise_Qty - Math.Abs(mintTotal_SD_Net_Qty)
                             If lngFinalNetQty > 0 Then
-                                dblFinalNetSellRate = (mdblSell_Excercise_Amount - mintTotal_SD_Net_Amount) / lngFinalNetQty
+                                dblFinalNetSellRate = (mdblSell_Excercise_Amount - Math.Abs(mintTotal_SD_Net_Amount)) / lngFinalNetQty
                             End If
                             If mintBuy_Excercise_Qty > 0 Then
                                 dblFinalNetBuyRate = mdblBuy_Excercise_Amount / mintBuy_Excercise_Qty
@@ -735,7 +735,11 @@ Partial Public Class frmListNetPosition
                     If (mstrMarketType = Constants.General.MKT_CURRENCY_VALUE) Then
                         strTemp2 = FormatNumber(dblSellPrice, 4, TriState.True, TriState.UseDefault, TriState.False)
                     Else
-                        strTemp2 = FormatNumber(dblSellPrice, GlobalVariables.gintPriceDecimalPlaces, TriState.True, TriState.UseDefault, TriState.False)
+                        If (GlobalVariables.gblnTruncatePrices) Then
+                            strTemp2 = TruncateNumber(dblSellPrice, GlobalVariables.gintPriceDecimalPlaces)
+                        Else
+                            strTemp2 = FormatNumber(dblSellPrice, GlobalVariables.gintPriceDecimalPlaces, TriState.True, TriState.UseDefault, TriState.False)
+                        End If
                     End If
 
                     If (mdblNetAmount <> 0) Then

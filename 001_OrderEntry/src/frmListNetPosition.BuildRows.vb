@@ -88,7 +88,7 @@ Partial Public Class frmListNetPosition
             Dim Result As String = FTConstants.EMPTY_STRING
             ' Result stays empty when the integer part's own text contains PERIOD.
             If splitWord = -1 Then
-                Result = strInt & FTConstants.PERIOD & StrAfterDec
+                Result = If(Value < 0 AndAlso strInt = 0, "-" & FTConstants.ZERO, strInt.ToString()) & FTConstants.PERIOD & StrAfterDec
             End If
             Return Result
         Catch ex As Exception
@@ -240,9 +240,7 @@ Partial Public Class frmListNetPosition
                                     Dim strToken As String = FTConstants.EMPTY_STRING
                                     Dim strQuery As String = FTConstants.EMPTY_STRING
 
-                                    If arrEXDet(i) = FTConstants.EMPTY_STRING Then
-                                        Continue For
-                                    End If
+                                    If arrEXDet(i) <> FTConstants.EMPTY_STRING Then
 
                                     ' For EX_ALL the row yields a ZALVITRO key from the MTF_SELL_QTY
                                     ' column value and an NSE key from the MTF_BUY_QTY value, each
@@ -268,12 +266,13 @@ Partial Public Class frmListNetPosition
                                         End If
                                     End If
 
+                                    End If
+
                                     strToken = FTConstants.EMPTY_STRING
                                     strQuery = FTConstants.EMPTY_STRING
 
-                                    ' This is reached only when the ZALVITRO value above was present.
-                                    ' The Continue For at the ZALVITRO check also skips this NSE key,
-                                    ' so a row with no ZALVITRO value subscribes to neither exchange.
+                                    ' The NSE key is checked whether or not the ZALVITRO value above
+                                    ' was present.
                                     If arrNSETrdExc(i) = FTConstants.EMPTY_STRING Then
                                         Continue For
                                     End If
@@ -547,7 +546,7 @@ Partial Public Class frmListNetPosition
                         ' the three cases excluded below, the cell stays empty.
                         If utilitiesModule.ShowBoth AndAlso intInstType = 92 AndAlso currentTabIndex = 3 Then
                             strExchange = rh.getField(0, 3)
-                            strExchange.Trim()
+                            strExchange = strExchange.Trim()
                             If strExchange = FTConstants.EX_BOTH_VALUE Then
                                 sbRow.Append(rh.getField(0, 68) & FTConstants.DOL & Constants.General.EX_ZALVITRO_VALUE & FTConstants.DOL & rh.getField(0, 6))
                             Else

@@ -103,7 +103,7 @@ Partial Public Class frmListNetPosition
     End Sub
 
     Public Sub UpdateMTM(ByVal pstrBroadCastMsg As String)
-        ' Any failure here is swallowed and the quote is lost. That includes the tables not having
+        ' Any failure here is logged and the quote is lost. That includes the tables not having
         ' been created yet.
         Try
             Dim lobjRecordHelper As New RecordSplitter.RecordHelper(pstrBroadCastMsg)
@@ -111,7 +111,7 @@ Partial Public Class frmListNetPosition
             UpdateUnique_MTM(lobjRecordHelper)
 
         Catch expException As Exception
-
+            Logger.WriteLog(System.Reflection.MethodInfo.GetCurrentMethod.Name + expException.Message.ToString())
         End Try
     End Sub
 
@@ -198,12 +198,16 @@ Partial Public Class frmListNetPosition
                         End SyncLock
 
                         ' The loop runs on the key snapshot, outside the lock, so UpdateUnique_MTM
-                        ' can keep storing meanwhile. Each key is removed after ProcessData
-                        ' returns, whether or not the message was used.
+                        ' can keep storing meanwhile. Each key is removed before ProcessData
+                        ' runs, whether or not the message is used.
                         For lintCounter As Integer = 0 To larrKeys.Length - 1
                             If Not String.IsNullOrEmpty(larrKeys(lintCounter)) Then
-                                ProcessData(mhshTableToBeProcessed(larrKeys(lintCounter)))
-                                mhshTableToBeProcessed.Remove(larrKeys(lintCounter))
+                                Dim lstrMsg As String
+                                SyncLock mhshTableToBeProcessed
+                                    lstrMsg = mhshTableToBeProcessed(larrKeys(lintCounter))
+                                    mhshTableToBeProcessed.Remove(larrKeys(lintCounter))
+                                End SyncLock
+                                ProcessData(lstrMsg)
                             End If
                         Next
                     End If
@@ -259,7 +263,7 @@ Partial Public Class frmListNetPosition
             ldblActualMultiplier = ClsQuotesHash.GetMultiplierFromHash(lstrExchange, lstrToken, lstrScripCode)
             stkMktLot = ClsQuotesHash.GetMktlotFromHash(lstrExchange, lstrToken, lstrScripCode)
 
-            If (lstrToken = EX_MCX_VALUE AndAlso lstrScripCode = MKT_COMMODITIES_VALUE) Then
+            If (lstrExchange = EX_MCX_VALUE AndAlso lstrScripCode = MKT_COMMODITIES_VALUE) Then
                 ldblActualMultiplier = 1.0
             End If
 
@@ -296,7 +300,7 @@ Partial Public Class frmListNetPosition
 
                 CleanUp()
 
-                If AlterMktlotMultiplier(lintCounter, lstrLTP, CInt(lstrToken)) Then
+                If AlterMktlotMultiplier(lintCounter, lstrLTP, CInt(lstrExchange)) Then
                     lblnIsRowUpdated = False
 
                     If mintmktPl <> -999 AndAlso IsNumeric(ljvPositionBook.GetItemAt(lintCounter, mintmktPl)) Then
@@ -307,6 +311,7 @@ Partial Public Class frmListNetPosition
 
                     ' This is read after SetNewNetMTMPL, so the sum uses whatever the row holds
                     ' once it has run.
+                    ldblNetMTMPL = 0
                     If mintmktPl <> -999 AndAlso IsNumeric(ljvPositionBook.GetItemAt(lintCounter, mintmktPl)) Then
                         ldblNetMTMPL = ljvPositionBook.GetItemAt(lintCounter, mintmktPl)
                     End If
@@ -445,6 +450,7 @@ Partial Public Class frmListNetPosition
                             If AlterMktlotMultiplier(lRowIndex, lstrToken, lintExchange) Then
                                 lblnIsRowUpdated = True
                                 lblnHasDifference = False
+                                ldblNetPL = 0
                                 If mintmktPl <> -999 AndAlso IsNumeric(ljvPositionBook.GetItemAt(lRowIndex, mintmktPl)) Then
                                     ldblNetPL = ljvPositionBook.GetItemAt(lRowIndex, mintmktPl)
                                 End If
@@ -464,6 +470,7 @@ Partial Public Class frmListNetPosition
                                 End If
 
                                 SetNewNetMTMPL(lstrToken, lRowIndex, lstrMktLot, lintStockName, lintExchange, lstrTradeKey.ToString(), ldblMultiplier, False)
+                                ldblOldNetMTMPL = 0
                                 If mintmktPl <> -999 AndAlso IsNumeric(ljvPositionBook.GetItemAt(lRowIndex, mintmktPl)) Then
                                     ldblOldNetMTMPL = ljvPositionBook.GetItemAt(lRowIndex, mintmktPl)
                                 End If

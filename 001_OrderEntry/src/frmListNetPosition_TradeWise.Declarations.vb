@@ -107,9 +107,10 @@ Partial Public Class frmListNetPosition_TradeWise
                 ' it is on.
                 intDecimalPrecision = COMMON_CONSTANTS.ExchCurrencyDecimalPositions
 
-                ' strTemp and intCnt live outside the loop and change only when the exchange cell
-                ' is read and is numeric. Otherwise the previous row's market value decides this
-                ' row's precision.
+                ' strTemp and intCnt are cleared for each row and change only when the exchange
+                ' cell is read and is numeric.
+                strTemp = ""
+                intCnt = 0
                 If mintExchPos <> -999 Then
                     strTemp = .GetValueOfObjectAt(objList, mintExchPos)
                 End If
@@ -531,7 +532,9 @@ Partial Public Class frmListNetPosition_TradeWise
                 strRevdata += REVERSAL_KEY_IDENTIFIER
                 strRevdata += lstItems.SubItems(intQtyPosition).Text.Trim
                 strRevdata += REVERSAL_KEY_IDENTIFIER
-                strRevdata += lstItems.SubItems(intTokenPos).Text.Trim
+                If intTokenPos <> -999 Then
+                    strRevdata += lstItems.SubItems(intTokenPos).Text.Trim
+                End If
 
             End If
 
@@ -659,6 +662,9 @@ Partial Public Class frmListNetPosition_TradeWise
             End If
 
             FinalValue = PositiveValue & DECIMAL_SEPARATOR & DecimalValue
+            If Value < FNUMERICZERO AndAlso PositiveValue = 0 Then
+                FinalValue = "-" & FinalValue
+            End If
 
             Return FinalValue
         Catch ex As Exception
@@ -683,15 +689,15 @@ Partial Public Class frmListNetPosition_TradeWise
         Const WM_NCLBUTTONDOWN_SYSMENU = &H3
         Const WM_NCRBUTTONDOWN_SYSMENU = &HA4
 
-        ' The base handler runs first, so the cases below react after default processing. Exit Sub
-        ' only skips the rest of this method.
-        MyBase.WndProc(m)
+        ' The base handler runs after the cases below, so Exit Sub skips default processing.
 
         Select Case m.Msg
             Case WM_SYSCOMMAND
                 ' The low four bits of an SC_ command in wParam are used by the system, hence the
                 ' mask before comparing.
                 If (m.WParam.ToInt32() And &HFFF0) = SC_MAXIMIZE Then
+                    ' A maximise still gets the default processing first.
+                    MyBase.WndProc(m)
                     ' This flag sends the next non-client left click to the close/caption branch,
                     ' even when it lands on a border.
                     mblnKeyBoardClicked = True
@@ -739,7 +745,10 @@ Partial Public Class frmListNetPosition_TradeWise
                     End If
                 End If
                 m.Result = System.IntPtr.Zero 'avoid opening the submenu.
+                Exit Sub
         End Select
+
+        MyBase.WndProc(m)
     End Sub
 
     ''' <summary>

@@ -455,7 +455,8 @@ Partial Public Class frmListNetPosition_TradeWise
             End If
 
             If userIdSubUser.Length > 0 Then
-                If sb.Length > 0 Then sb.Append(SearchConstants.CONSTAND + SearchConstants.PARAMUSERID + SearchConstants.CONSTEQUAL + userIdSubUser)
+                If sb.Length > 0 Then sb.Append(SearchConstants.CONSTAND)
+                sb.Append(SearchConstants.PARAMUSERID + SearchConstants.CONSTEQUAL + userIdSubUser)
                 sb.Append(SearchConstants.CONSTAND + SearchConstants.PARAMEXCHANGE + SearchConstants.CONSTEQUAL + mExchange)
                 sb.Append(SearchConstants.CONSTAND + SearchConstants.PARAMTOKEN + SearchConstants.CONSTEQUAL + SelectedSymbol)
             End If
@@ -482,6 +483,7 @@ Partial Public Class frmListNetPosition_TradeWise
             Return True
         Catch ex As Exception
             Me.Cursor = Cursors.Default
+            EnableControls(True)
             modVariables.ShowErrorMessage(Me, ex.Message, modVariables.showOrderErrorMessage, Me.Text, MessageBoxIcon.Exclamation)
             Return False
         End Try
@@ -564,11 +566,8 @@ Partial Public Class frmListNetPosition_TradeWise
 
                         Try
                             Me.Cursor = Cursors.Default
-                            ' recordResultHelper is set to Nothing before ShowRecords, so
-                            ' ShowRecords always receives Nothing. The helper is parsed again
-                            ' below only when bShowSOD is set. Without bShowSOD, the totals block
-                            ' is skipped and clearLabels runs instead.
-                            recordResultHelper = Nothing
+                            ' ShowRecords receives the parsed helper. The helper is parsed again
+                            ' below when bShowSOD is set, and is then used for the totals block.
                             listLoaded = True
                             Clear()
                             EnableControls(True)
@@ -580,6 +579,7 @@ Partial Public Class frmListNetPosition_TradeWise
                             End If
                             lvwStocks.Focus()
                         Catch ex As Exception
+                            Logger.WriteLog("Exception in RecordSetList :" + ex.Message)
                         End Try
 
                         Try
@@ -605,10 +605,10 @@ Partial Public Class frmListNetPosition_TradeWise
                     ' The last record is the totals row. Its field 2 carries the message
                     ' indicator, or field 3 when field 2 is NotAvailable. Totals are read only
                     ' when that indicator is LastRecordMessageIndicator.
-                    If recordResultHelper IsNot Nothing AndAlso recordResultHelper.records(recordResultHelper.records.Length - 1).Length > 1 Then
+                    If recordResultHelper IsNot Nothing AndAlso recordResultHelper.records(recordResultHelper.records.Length - 1).Length > 2 Then
                         Dim msgIndicator As String = NotAvailable
                         msgIndicator = recordResultHelper.records(recordResultHelper.records.Length - 1)(2)
-                        If msgIndicator = NotAvailable Then
+                        If msgIndicator = NotAvailable AndAlso recordResultHelper.records(recordResultHelper.records.Length - 1).Length > 3 Then
                             msgIndicator = recordResultHelper.records(recordResultHelper.records.Length - 1)(3)
                         End If
                         If (msgIndicator.Trim() = LastRecordMessageIndicator) Then
@@ -648,7 +648,7 @@ Partial Public Class frmListNetPosition_TradeWise
                     End If
                     AdjustAvgPrcDecimal()
                 Catch ex As Exception
-
+                    Logger.WriteLog("Exception in RecordSetList :" + ex.Message)
                 Finally
                     ' Runs on every path, so selectionFilter never stays set after a response.
                     selectionFilter = False

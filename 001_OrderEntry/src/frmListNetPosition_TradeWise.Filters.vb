@@ -33,7 +33,7 @@ Partial Public Class frmListNetPosition_TradeWise
     End Sub
 
     Private Sub Controller_OnClearReceived(ByVal e As RecordSplitter.RecordHelper)
-        CType(olvNetPosition, ObjectListView).Items.Clear()
+        CType(olvNetPosition, VirtualObjectListView).ClearObjects()
     End Sub
 
     ''' <summary>

@@ -293,17 +293,16 @@ Partial Public Class frmListNetPosition_TradeWise
 
             lSODValues = ZALRORO.StartOfDayPositions.getSDBSQtyNAmnt(lSegmentKey, lExchange, lMarket, lScrip, lClient, "N")
 
-            ' Turnover is sell minus buy while quantity is buy minus sell, so the two carry
-            ' opposite signs for a long position.
-            lTotalBroughtTurnOver = lSODValues.SDSellAmount - lSODValues.SDBuyAmount
+            ' Turnover and quantity are both buy minus sell, so the two carry the same sign for a
+            ' long position.
+            lTotalBroughtTurnOver = lSODValues.SDBuyAmount - lSODValues.SDSellAmount
             lTotalBroughtQuantity = lSODValues.SDBuyQuantity - lSODValues.SDSellQuantity
 
             If lTotalBroughtQuantity > 0 Then
-                ' The quantity cancels out, so the result is the absolute start-of-day turnover,
-                ' times 100 outside the currency market. For example, turnover -2500 and quantity
-                ' 5 give -12500, then -1250000, and 250000 after dividing by 5 and taking the
-                ' absolute value.
-                lAveragePrice = lTotalBroughtTurnOver * lTotalBroughtQuantity
+                ' The result is the absolute start-of-day turnover per unit, times 100 outside the
+                ' currency market. For example, turnover 2500 and quantity 5 give 2500, then
+                ' 250000, and 50000 after dividing by 5 and taking the absolute value.
+                lAveragePrice = lTotalBroughtTurnOver
                 If lMarket <> MKT_CURRENCY_VALUE Then
                     lAveragePrice = lAveragePrice * 100.0
                 End If

@@ -241,9 +241,8 @@ Partial Public Class frmListNetPosition_TradeWise
             ' trade's product.
             sdbsq_values = getSDBSQtyNAmnt(token_str, exc, market_id, symbol_name, trans_type, PROD_TYPE_NRML)
 
-            ' The value is sell minus buy while the quantity is buy minus sell, so the two carry
-            ' opposite signs.
-            sdb_sq_value1 = sdbsq_values.SDSellAmount - sdbsq_values.SDBuyAmount
+            ' The value and the quantity are both buy minus sell, so the two carry the same sign.
+            sdb_sq_value1 = sdbsq_values.SDBuyAmount - sdbsq_values.SDSellAmount
             sdb_sq_quan = sdbsq_values.SDBuyQuantity - sdbsq_values.SDSellQuantity
             If sdb_sq_quan > 0 Then
                 avg_cover_rate = sdb_sq_value1 * sdb_sq_quan

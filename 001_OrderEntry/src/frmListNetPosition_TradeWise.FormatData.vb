@@ -36,8 +36,8 @@ Partial Public Class frmListNetPosition_TradeWise
         ' Builds one display row from a trade record. It merges the trade with any existing grid
         ' row for the same key and with start-of-day positions. Output is "#<column count>|<header
         ' string>|" followed by the cells in header order, joined by RECORD_SEPERATOR. If the grid
-        ' has no headers, it returns Nothing. If an exception is thrown, it is logged and whatever
-        ' was built so far is returned. row_idx receives the matching grid row, or a negative
+        ' has no headers, it returns Nothing. If an exception is thrown, it is logged and EMPTY
+        ' is returned. row_idx receives the matching grid row, or a negative
         ' value when there is none.
         Dim buy_qty, sell_qty As Long
         Dim buy_value, sell_value, buy_rate, sell_rate As Double
@@ -225,9 +225,11 @@ Partial Public Class frmListNetPosition_TradeWise
                 End If
             End If
             ' An existing row gets a net rate of net value divided by net quantity. A new row uses
-            ' the raw trade rate rather than the rounded actual_rate.
+            ' the raw trade rate rather than the rounded actual_rate. A flat position gets zero.
             If (is_exist = True) Then
-                If market_id = MKT_CURRENCY_VALUE Then
+                If net_qty = 0 Then
+                    net_rate = 0
+                ElseIf market_id = MKT_CURRENCY_VALUE Then
                     net_rate = CDbl(FormatNumber((net_value / net_qty), 4, TriState.UseDefault, TriState.UseDefault,
                                                  TriState.UseDefault))
                 Else
@@ -245,7 +247,7 @@ Partial Public Class frmListNetPosition_TradeWise
             sdb_sq_value1 = sdbsq_values.SDBuyAmount - sdbsq_values.SDSellAmount
             sdb_sq_quan = sdbsq_values.SDBuyQuantity - sdbsq_values.SDSellQuantity
             If sdb_sq_quan > 0 Then
-                avg_cover_rate = sdb_sq_value1 * sdb_sq_quan
+                avg_cover_rate = sdb_sq_value1
                 If market_id <> MKT_CURRENCY_VALUE Then avg_cover_rate *= 100
                 avg_cover_rate = Math.Abs(avg_cover_rate / sdb_sq_quan)
             End If
@@ -481,8 +483,9 @@ Partial Public Class frmListNetPosition_TradeWise
                 output_str.Remove(output_str.Length - 1, 1)
             End If
         Catch ex As Exception
-            ' The exception is swallowed, so a partial row can still reach the caller.
+            ' The exception is logged and no partial row reaches the caller.
             Logger.WriteLog("Exception in format depth data" & ex.Message)
+            Return EMPTY
         End Try
         Return output_str.ToString
 

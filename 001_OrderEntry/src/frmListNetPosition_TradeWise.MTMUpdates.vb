@@ -389,8 +389,12 @@ Partial Public Class frmListNetPosition_TradeWise
                         End SyncLock
                         For indexOfArray As Integer = 0 To arrKeys.Length - 1
                             If String.IsNullOrEmpty(arrKeys(indexOfArray)) = False Then
-                                FillCollectedDataInList(MtMHash.Item(arrKeys(indexOfArray)))
-                                MtMHash.Remove(arrKeys(indexOfArray))
+                                Dim strPendingData As String
+                                SyncLock MtMHash
+                                    strPendingData = MtMHash.Item(arrKeys(indexOfArray))
+                                    MtMHash.Remove(arrKeys(indexOfArray))
+                                End SyncLock
+                                FillCollectedDataInList(strPendingData)
                             End If
                         Next
 

@@ -215,8 +215,7 @@ Partial Public Class frmListOrders
 
     ''' <summary>
     ''' Releases held bulk orders picked by checkbox when checkboxes are shown, otherwise by
-    ''' selection. The count and the first row follow that choice, but the side check below walks
-    ''' SelectedItems in both modes.
+    ''' selection. The count, the first row and the side check below all follow that choice.
     ''' </summary>
     Private Sub VirtualBulkReleaseToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim arrHeader(5) As String
@@ -235,7 +234,7 @@ Partial Public Class frmListOrders
                 lstrItem = CType(VirtualObjectListView1.CheckedItems(0), ListViewItem)
             End If
 
-            icItems1 = VirtualObjectListView1.SelectedItems
+            icItems1 = VirtualObjectListView1.CheckedItems
         Else
             lintSelectedCount = VirtualObjectListView1.SelectedItems.Count
             If VirtualObjectListView1.SelectedItems.Count > 0 Then
@@ -251,7 +250,7 @@ Partial Public Class frmListOrders
                 lstrItem = CType(VirtualObjectListView1.CheckedItems(0), ListViewItem)
             End If
 
-            icItems1 = VirtualObjectListView1.SelectedItems
+            icItems1 = VirtualObjectListView1.CheckedItems
         Else
             lintSelectedCount = VirtualObjectListView1.SelectedItems.Count
             If VirtualObjectListView1.SelectedItems.Count > 0 Then
@@ -336,7 +335,7 @@ Partial Public Class frmListOrders
                         OpenMessageBox(Me, sResponse(1).ToString, objMDI, Text, MessageBoxIcon.Exclamation)
                     Else
                         VirtualObjectListView1.DecrementRecordCount()
-                        VirtualObjectListView1.RemoveObjectAt(VirtualObjectListView1.SelectedIndices.Item(0))
+                        VirtualObjectListView1.RemoveObjectAt(lstrItem.Index)
                     End If
                 Else
                     Me.AddToIncomingQueue(URL_UPLOAD_BULK_ORDERS, arrHeader, arrValue, False, KeyMapConstants.MODIFICATION, String.Empty)

@@ -384,6 +384,8 @@ Partial Public Class frmListOrders
                 End If
             End SyncLock
         Catch exp As System.Exception
+            Logger.WriteLog(SRMMessages.OrderBók + exp.Message)
+            Logger.WriteLog(SRMMessages.OrderBók + exp.StackTrace)
         End Try
     End Sub
 
@@ -436,7 +438,7 @@ Partial Public Class frmListOrders
         For lCount As Integer = 0 To m_ScreenSQL.GetUserScreenFields.Count - 1
             m_objscreenField = CType(m_ScreenSQL.GetUserScreenFields(lCount), LocalDb.ScreenSQL.ScreenField)
             If (m_objscreenField.DisplayName.Trim.ToUpper = SRMMessages.OrdTyp.Trim.ToUpper) Then
-                lstrIndex = m_tradeLocationNameMap(m_objscreenField.DisplayName.ToUpper)
+                lstrIndex = m_tradeNameLocationMap(SRMMessages.OrdTyp.ToUpper)
                 If (pproToFilter.getField(5, CInt(lstrIndex)) = EMPTY_STRING OrElse CDbl(pproToFilter.getField(5, CInt(lstrIndex))) = 0) Then
                     Return True
                 End If

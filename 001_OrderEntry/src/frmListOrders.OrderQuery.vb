@@ -73,6 +73,7 @@ Partial Public Class frmListOrders
                     strbWhereClauseForZALRORO.Append(QUOTE)
                     strbWhereClauseForZALRORO.Append(EscapeSqlLiteral(strWhere(2).Trim.ToUpper))
                     strbWhereClauseForZALRORO.Append(PERCENT)
+                    strbWhereClauseForZALRORO.Append(QUOTE)
 
                     strbWhereClauseForZALRORO.Append(RB)
                 End If
@@ -255,15 +256,7 @@ Partial Public Class frmListOrders
 
             Call InitializeETIScreens(False)
 
-            Select Case pOrdNo
-
-                Case ""
-                    If Not pAsync Then
-                        ResponseHandler = New HTTPHelper.ResponseReturnedForOrder(AddressOf RefreshForm)
-                        blnIsCallRefreshForm = True
-                    Else
-                        ResponseHandler = New HTTPHelper.ResponseReturned(AddressOf PerformOrdModResponse)
-                    End If
+            Select Case pFunctionCode
 
                 Case constFuncCodeGetOrdLogFlt
                     bRetVal = True
@@ -271,6 +264,16 @@ Partial Public Class frmListOrders
 
                 Case constFuncCodeGetPendingOrd, constFuncCodeGetExecutedOrd, constFuncCodeGetAuction
                     ResponseHandler = New HTTPHelper.ResponseReturned(AddressOf ProcessListOrdersResponse)
+
+                Case Else
+                    If pOrdNo = "" Then
+                        If Not pAsync Then
+                            ResponseHandler = New HTTPHelper.ResponseReturnedForOrder(AddressOf RefreshForm)
+                            blnIsCallRefreshForm = True
+                        Else
+                            ResponseHandler = New HTTPHelper.ResponseReturned(AddressOf PerformOrdModResponse)
+                        End If
+                    End If
 
             End Select
             If ResponseHandler IsNot Nothing Then
@@ -398,6 +401,10 @@ Partial Public Class frmListOrders
 
                         Else
                             htParams = CType(htParent_ChildList(strScripHashKey), Hashtable)
+                            If htParams Is Nothing Then
+                                htParams = New Hashtable
+                                htParent_ChildList.Add(strScripHashKey, htParams)
+                            End If
 
                             If (htParams.ContainsKey(strLMT_PRC_ChildHashKey)) Then
                                 listParent = CType(htParams(strLMT_PRC_ChildHashKey), List(Of String))

@@ -165,6 +165,10 @@ Partial Public Class frmListOrders
 
                     Dim aHshTempHash As Hashtable
                     aHshTempHash = CType(mhshListeners.Item(mStrKey1), Hashtable)
+                    If aHshTempHash Is Nothing Then
+                        aHshTempHash = New Hashtable()
+                        mhshListeners.Add(mStrKey1, aHshTempHash)
+                    End If
                     Dim mLtsOrderCodes As List(Of String)
 
                     If aHshTempHash.ContainsKey(strDisclosedkey) Then

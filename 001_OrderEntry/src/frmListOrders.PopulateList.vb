@@ -133,8 +133,7 @@ Partial Public Class frmListOrders
                 Catch e As System.Exception
                     Logger.WriteLog(" populateordersList" + e.Message)
                 End Try
-                ' This block runs even when parsing failed above. Any error in it is swallowed
-                ' without logging.
+                ' This block runs even when parsing failed above. Any error in it is logged.
                 Try
                     recordSplit = Nothing
                     AddRecordsToListview(True)
@@ -143,7 +142,7 @@ Partial Public Class frmListOrders
                     PopulateEmptyOrdersList1(recordSplit, False)
                     AdjustAvgPrcDecimalForTrd()
                 Catch ex As Exception
-
+                    Logger.WriteLog(" populateordersList" + ex.Message)
                 End Try
             End SyncLock
 
@@ -173,6 +172,8 @@ Partial Public Class frmListOrders
                 End If
                 If strCurr = Constants.General.MKT_CURRENCY Then
                     intDecimallength = 4
+                Else
+                    intDecimallength = 2
                 End If
 
                 If intIndexofColumn <> -999 Then
@@ -202,6 +203,10 @@ Partial Public Class frmListOrders
 #Region "Function RefreshOrdersList(ByVal strOutput As String)"
     Private Sub RefreshOrdersList(ByVal strOutput As String)
         If (mblnFirstTime) Then
+            If (Me.InvokeRequired) Then
+                Invoke(New SetDelegatedString(AddressOf RefreshOrdersList), New Object() {strOutput})
+                Return
+            End If
             SyncLock Me
                 Dim tmpHelper As RecordHelper
                 Dim dele As System.Delegate
@@ -218,11 +223,15 @@ Partial Public Class frmListOrders
                         If dele IsNot Nothing Then
                             Dim lDelegate As SetDelegatedMessage
                             lDelegate = dele
-                            Dim objIAr As IAsyncResult = BeginInvoke(lDelegate, New Object() {tmpHelper})
-                            While (Not objIAr.IsCompleted)
-                                Thread.Sleep(5)
-                            End While
-                            EndInvoke(objIAr)
+                            If Me.InvokeRequired Then
+                                Dim objIAr As IAsyncResult = BeginInvoke(lDelegate, New Object() {tmpHelper})
+                                While (Not objIAr.IsCompleted)
+                                    Thread.Sleep(5)
+                                End While
+                                EndInvoke(objIAr)
+                            Else
+                                lDelegate(tmpHelper)
+                            End If
                         End If
                     Else
                         ' On success the reply itself is not shown. The whole list is reloaded
@@ -243,11 +252,15 @@ Partial Public Class frmListOrders
                     If dele IsNot Nothing Then
                         Dim lDelegate As SetDelegatedMessage
                         lDelegate = dele
-                        Dim objIAr As IAsyncResult = BeginInvoke(lDelegate, New Object() {tmpHelper})
-                        While (Not objIAr.IsCompleted)
-                            Thread.Sleep(5)
-                        End While
-                        EndInvoke(objIAr)
+                        If Me.InvokeRequired Then
+                            Dim objIAr As IAsyncResult = BeginInvoke(lDelegate, New Object() {tmpHelper})
+                            While (Not objIAr.IsCompleted)
+                                Thread.Sleep(5)
+                            End While
+                            EndInvoke(objIAr)
+                        Else
+                            lDelegate(tmpHelper)
+                        End If
                     End If
                 Catch ex As Exception
                     Logger.WriteLog("GenerateDynamicSortinge" + ex.Message)

@@ -113,7 +113,7 @@ Partial Public Class frmListOrders
                     strSymbol = strSymbol & Constants.General.SELL_VALUE
                 End If
 
-                Dim stockInfo As String() = {strKey_Empty}
+                Dim stockInfo(30) As String
                 stockInfo.Copy(CurrentSession.HashStocksDetailsInfo(strSymbol), stockInfo, 31)
                 If String.IsNullOrEmpty(stockInfo(15).Trim) = False Then blnDisplayMsg = CBool(stockInfo(15))
 
@@ -126,7 +126,7 @@ Partial Public Class frmListOrders
         Else
             ' In this path the confirmation lookup runs only for exactly one selected row. With
             ' more rows blnDisplayMsg stays False and the confirmation dialog below is skipped.
-            itemCount = lvwItems.SelectedItems.Count
+            itemCount = lstSizeToCheck.Count
 
             If itemCount = 1 Then
 
@@ -210,8 +210,9 @@ Partial Public Class frmListOrders
             Exit Sub
         End If
 
-        ' The confirmation is skipped when gblnIsCashtamizerOn is set or no row asks for it.
-        If Not CurrentSession.gblnIsCashtamizerOn AndAlso blnDisplayMsg Then
+        ' The confirmation is skipped when gblnIsCashtamizerOn is set, no row asks for it, or it
+        ' was already asked for an outside call.
+        If Not CurrentSession.gblnIsCashtamizerOn AndAlso blnDisplayMsg AndAlso Not pblnIsCalledFromOutSide Then
             If MessageBox.Show(Me, Constants.Orders.CANCEL_ORDER, CurrentSession.ApplicationTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Information, CType(intDefBtn, MessageBoxDefaultButton)) = DialogResult.No Then
                 Exit Sub
             End If
@@ -635,7 +636,7 @@ Partial Public Class frmListOrders
                 End If
             End If
         Catch ex As Exception
-
+            Logger.WriteLog(Constants.MPC_Constant.LOG_ERR & ex.Message)
         Finally
             ' Finally also runs for the Exit Sub branches inside the Try. So even a declined
             ' confirmation restarts the double-click window, but the lines after End Try are

@@ -46,7 +46,7 @@ Partial Public Class frmListOrders
         Dim ExchangeId, strScripCode, strMarketCode, strBuyOrSellCode As String
 
         ' Every index is compared against -999 before it is used to read sub-items.
-        If indexRiskDeptFNO <> -999 Then
+        If indexScripCode <> -999 AndAlso indexMarketCode <> -999 AndAlso indexBuyOrSellCode <> -999 Then
 
             If selectedItemsCount = 0 Then
                 Return ColumnIndexCollection

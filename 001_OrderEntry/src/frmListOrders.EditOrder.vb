@@ -124,8 +124,8 @@ Partial Public Class frmListOrders
             Dim strMarket As String = M_STR_EMPTY
             Dim strNewLimitPrice As String = M_STR_EMPTY
             Dim listOfOrderNumber As String
-            ' The wait cursor is reset on the mismatch returns and after the success response is
-            ' handled.
+            ' The wait cursor is reset on the mismatch returns and at the end of the multi-order
+            ' edit.
             Cursor = Cursors.WaitCursor
             ' Multi-order editing runs only when the status filter differs from
             ' MULTIORDEREDIT_TBSCOMBOVALUE. If the filter equals that value, nothing happens after
@@ -149,15 +149,16 @@ Partial Public Class frmListOrders
                             listOfOrderNumber = listOfOrderNumber & objListViewItem.SubItems(intColOrderNOIndex).Text.Trim() & CHR_COMMA
                             strExchange = FTIWindow.CurrentInstance.ScripBar.GetExchangeId(objListViewItem.SubItems(intColExchangeIndex).Text.Trim())
                             strSymbol = objListViewItem.SubItems(intColSymbolIndex).Text.Trim()
-                            ' The comparison key is "symbol,market text,limit price". Rows with
-                            ' symbol X, market M and price 250.50 give "X,M,250.50". All selected
-                            ' rows must produce the same key.
+                            ' The comparison key is "symbol,market text,limit price,exchange text".
+                            ' Rows with symbol X, market M, price 250.50 and exchange E give
+                            ' "X,M,250.50,E". All selected rows must produce the same key.
                             strSymbol = strSymbol & CHR_COMMA
                             strMarket = FTIWindow.CurrentInstance.ScripBar.GetMarketId(objListViewItem.SubItems(intColMarketIndex).Text.Trim())
                             strSymbol = strSymbol & objListViewItem.SubItems(intColMarketIndex).Text.Trim()
 
                             strSymbol = strSymbol & CHR_COMMA
                             strSymbol = strSymbol & objListViewItem.SubItems(intColLimitPriceIndex).Text.Trim()
+                            strSymbol = strSymbol & CHR_COMMA & objListViewItem.SubItems(intColExchangeIndex).Text.Trim()
 
                             '' PH:2 related changes
                             If strAssetClass.Trim() <> BLANK_STRING Then
@@ -192,7 +193,7 @@ Partial Public Class frmListOrders
                                 End If
                             End If
                             ' strExchange and strMarket hold the ids of the last row in the loop.
-                            ' Exchange text is not part of the key on this path.
+                            ' Exchange and market text are part of the key, so every row shares them.
                             If (EnableMultiOrdersEdit(listOfOrderNumber, M_STR_EMPTY, strNewLimitPrice, strExchange, strMarket)) Then
                                 blnOrderEditSuccesfull = True
                                 listOfOrderNumber = M_STR_EMPTY
@@ -264,9 +265,9 @@ Partial Public Class frmListOrders
                         End If
                     End If
                 End If
-                ' A response is parsed only when EnableMultiOrdersEdit did not report success.
-                ' This covers the servlet response or a failed connected edit.
-                If Not (blnOrderEditSuccesfull) Then
+                ' A response is parsed only when one was received and EnableMultiOrdersEdit did
+                ' not report success. This covers the servlet response.
+                If Not (blnOrderEditSuccesfull) AndAlso strEditOrderResponse IsNot Nothing Then
                     Dim recordHelper As New RecordSplitter.RecordHelper(strEditOrderResponse)
                     ' The first field of the first record decides success. Otherwise the second
                     ' field is shown to the user as the message.
@@ -347,6 +348,7 @@ Partial Public Class frmListOrders
                     End If
                 End If
             End If
+            Cursor = Cursors.Default
 
         ElseIf selectedItemsCount = 1 Then
 
@@ -361,10 +363,10 @@ Partial Public Class frmListOrders
             If intCodeColMarketCode <> -999 Then market = m_SelectOrder.SubItems(intCodeColMarketCode).Text.Trim()
             Dim orderStatus As String = M_STR_EMPTY
 
-            Dim orderNumber As Integer = 0
+            Dim orderNumber As Long = 0
             If (intCodeColOrderNo <> -999) Then
-                ' The order number text is converted implicitly to Integer. Non-numeric text
-                ' throws, and so does a number beyond Int32 range.
+                ' The order number text is converted implicitly to Long. Non-numeric text
+                ' throws, and so does a number beyond Int64 range.
                 orderNumber = m_SelectOrder.SubItems(intCodeColOrderNo).Text.Trim()
             End If
 
@@ -405,9 +407,9 @@ Partial Public Class frmListOrders
             'Fixed in the bug EQT00074465
             Dim intComboIndex As Int32
             intComboIndex = Me.cboStatus.SelectedIndex
-            ' A selected filter whose status code is 5 also forces the fill-size path. Unlike the
-            ' multi-order path, SelectedIndex is used here without a -1 fallback.
-            If (mStrStatus(intComboIndex, 0) = 5) Then
+            ' A selected filter whose status code is 5 also forces the fill-size path. With no
+            ' selection (-1) the status lookup is skipped.
+            If (intComboIndex <> -1 AndAlso mStrStatus(intComboIndex, 0) = 5) Then
                 attemptToEditZalvitroCashOrderFromFO = 1
             End If
 
@@ -629,7 +631,8 @@ Partial Public Class frmListOrders
                         objSCashOrderInfo.BookType = objSCashOrderInfo.OrderType
 
                         Dim intBlkDealIndex As Int32 = lvwOrders.GetColumnIndex(LVOColumn.ORDER_COLUMN_BLOCKDEAL)
-                        Dim strBlkDeal As String = CType(m_SelectOrder.SubItems(intBlkDealIndex).Text.Trim(), String)
+                        Dim strBlkDeal As String = "0"
+                        If (intBlkDealIndex <> -999) Then strBlkDeal = CType(m_SelectOrder.SubItems(intBlkDealIndex).Text.Trim(), String)
 
                         ' Block deal needs both a positive block-deal column value and book type
                         ' MPL_BLOCK_ORDER. "And" evaluates both sides, so non-numeric block-deal

@@ -151,6 +151,7 @@ Partial Public Class frmListOrders
             Dim bufSnd As New StringBuilder
             bufSnd.Append(call_manually)
             bufSnd.Append(call_orderNo)
+            bufSnd.Append(strOrdNo & Constants.fldDelimiter)
             bufSnd.Append(call_exgOrderNo)
             bufSnd.Append(strnxtday)
             bufSnd.Append(strSession)

@@ -300,9 +300,9 @@ Partial Public Class frmListOrders
         strAllLocationString.Append(FIELD_DIVIDER)
         For intLoc = 0 To arrShowColumns.Length - 1
             If Not blnShowAll Then
-                ' A header with no entry in the map converts from Nothing to 0, so field 0 of the
-                ' record is written for it.
-                intKeyColumnIndex = m_objOrderLocationHash(arrShowColumns(intLoc).Trim().ToUpper())
+                ' A header with no entry in the map is treated as plain, so an empty value is
+                ' written for it.
+                intKeyColumnIndex = If(m_objOrderLocationHash.ContainsKey(arrShowColumns(intLoc).Trim().ToUpper()), m_objOrderLocationHash(arrShowColumns(intLoc).Trim().ToUpper()), -1)
 
             Else
                 intKeyColumnIndex = m_hashTradeLocation(arrShowColumns(intLoc).Trim().ToUpper())
@@ -351,7 +351,7 @@ Partial Public Class frmListOrders
 
         End If
         Try
-            If pobjThreadThatFetchedTheData Is Nothing Then
+            If pobjThreadThatFetchedTheData IsNot Nothing Then
                 pobjThreadThatFetchedTheData.Abort()
             End If
 

@@ -44,8 +44,11 @@ Public Class frmListSpotPrice
             End If
 
         Catch ex As Exception
-            ' Errors are only logged; the user sees no message.
+            ' Errors are logged, the list is cleared and the user is shown the error.
             Logger.WriteLog(LOG_ERR_IN_SERVER_RESPONSE & ex.Message)
+            ctlInheritedList.Clear()
+            Me.Cursor = Cursors.Default
+            MyMessage.Show(LOG_ERR_IN_SERVER_RESPONSE & ex.Message, MSG_ERROR, Me.Text, CustomDialogIcons.ICON_ERROR)
         End Try
     End Sub
 

@@ -83,10 +83,10 @@ Public Class frmListGappingDownToday
 
         ctlInheritedList.ScreenId = ScreenConstants.SCREEN_LIST_MOSTACTIVEBYVALUE
 
-        FillListView()
         lblGroupSeries.Visible = False
         cboGroupSeries.Visible = False
         CboTop.SelectedIndex = CboTop.FindString(a.fn.큖퀷())
+        FillListView()
         큕.퀭.큕(Me, pnlSearch, "Down Trending Stocks", 3, ctlInheritedList, dockmanger)
         cboGroupSeries.SelectedValue = 0
     End Sub

@@ -105,12 +105,10 @@ Partial Public Class frmListGappingUpToday
 
     Private Sub frmListGappingUpToday_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Me.ctlInheritedList.ScreenId = Constants.ScreenConstants.SCREEN_LIST_MOSTACTIVEBYVALUE
-        ' This runs before CboTop gets its selection a few lines below, so the first request sends
-        ' whatever CboTop.Text holds at that moment.
-        Me.FillListView()
         Me.lblGroupSeries.Visible = False
         Me.cboGroupSeries.Visible = False
         Me.CboTop.SelectedIndex = Me.CboTop.FindString(a.fn.큖퀷())
+        Me.FillListView()
         큕.퀭.큕(Me, Me.pnlSearch, "Gapping Up Scan", DockStyle.Left, Me.ctlInheritedList, dockmanger)
 
         Me.cboGroupSeries.SelectedValue = 0

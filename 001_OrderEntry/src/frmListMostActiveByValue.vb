@@ -76,10 +76,10 @@ Public Class frmListMostActiveByValue
 
     Private Sub frmListMostActiveByValue_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ctlInheritedList.ScreenId = Constants.ScreenConstants.SCREEN_LIST_MOSTACTIVEBYVALUE
-        Call FillListView()
         lblGroupSeries.Visible = False
         cboGroupSeries.Visible = False
         CboTop.SelectedIndex = CboTop.FindString("25")
+        Call FillListView()
 
         큕.퀭.큕(Me, pnlSearch, "Most Active By Value", 3, ctlInheritedList, dockmanger)
         Me.cboGroupSeries.SelectedValue = 0

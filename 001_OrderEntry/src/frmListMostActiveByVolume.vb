@@ -251,13 +251,11 @@ Public Class frmListMostActiveByVolume
     Private Sub OnLoad(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Me.ctlInheritedList.ScreenId = Constants.ScreenConstants.SCREEN_LIST_MOSTACTIVEBYVOLUME
-        ' This first request is built before CboTop, tbhigh and tbLow get their defaults below, so
-        ' it uses the controls' values as they stand at this point.
-        FillListView()
         lblGroupSeries.Visible = False
         cboGroupSeries.Visible = False
         ' If FindString finds no match it returns -1, which leaves CboTop with no selection.
         CboTop.SelectedIndex = CboTop.FindString(a.fn.큖퀷())
+        FillListView()
         큕.퀭.큕(Me, Me.pnlSearch, a.fn.퀰큣(), 3, Me.ctlInheritedList, Me.dockmanger)
         cboGroupSeries.SelectedValue = 0
         Me.tbhigh.Text = Constants.General.EMPTY

@@ -102,9 +102,9 @@ Public Class frmListStocksGainingMomentum
     Private Sub frmListStocksGainingMomentum_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
         ctlInheritedList.ScreenId = Constants.ScreenConstants.SCREEN_LIST_MOSTACTIVEBYVALUE
-        FillListView()
         ' Selects the third preset count as the default.
         CboTop.SelectedIndex = CboTop.FindString(CboTop.Items(2))
+        FillListView()
         큕.퀭.큕(Me, Me.pnlSearch, MyText, 3, ctlInheritedList, dockmanger)
     End Sub
 

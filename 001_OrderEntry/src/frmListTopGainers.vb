@@ -77,10 +77,10 @@ Public Class frmListTopGainers
     End Sub
     Private Sub frmListTopGainers_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ctlInheritedList.ScreenId = Constants.ScreenConstants.SCREEN_LIST_TOPGAINERS
-        FillListView()
         lblGroupSeries.Visible = False
         cboGroupSeries.Visible = False
         CboTop.SelectedIndex = CboTop.FindString(a.fn.큖퀷())
+        FillListView()
 
         큕.퀭.큕(Me, pnlSearch, "Top Gainers and Loosers", 3, ctlInheritedList, dockmanger)
         cboGroupSeries.SelectedValue = 0

@@ -87,12 +87,10 @@ Public Class frmListTopLosers
     Private Sub FrmListTop20s_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.ctlInheritedList.ScreenId = Constants.ScreenConstants.SCREEN_LIST_TOPLOSERS
 
-        ' The first request goes out before CboTop gets its default selection and before the price
-        ' boxes are set, so it carries whatever those controls hold at that point.
-        Me.FillListView()
         Me.lblGroupSeries.Visible = False
         Me.cboGroupSeries.Visible = False
         Me.CboTop.SelectedIndex = CboTop.FindString(a.fn.큖퀷())
+        Me.FillListView()
 
         큕.퀭.큕(Me, Me.pnlSearch, a.fn.퀰큣(), 3, Me.ctlInheritedList, DockManger)
 

@@ -236,7 +236,7 @@ Partial Class frmListStocksLoosingMomentum
         Me.lblMarket.Font = New System.Drawing.Font("Tahoma", 8.25!)
         Me.lblMarket.ForeColor = System.Drawing.SystemColors.ControlText
         Me.lblMarket.Location = New System.Drawing.Point(10, 32)
-        Me.lblMarket.Name = "ctlInheritedList"
+        Me.lblMarket.Name = "lblMarket"
         Me.lblMarket.Size = New System.Drawing.Size(40, 13)
         Me.lblMarket.SkipBackColorOverride = False
         Me.lblMarket.SkipFontOverride = False

@@ -219,6 +219,10 @@ Public Class frmListMostActiveByVolume
     End Sub
 
     Private Sub OnListFill(ByVal strResponseLine As String)
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf OnListFill), strResponseLine)
+            Return
+        End If
 
         System.Windows.Forms.Control.CheckForIllegalCrossThreadCalls = False
         Me.ctlInheritedList.ClearObjects()

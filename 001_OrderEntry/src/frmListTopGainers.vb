@@ -501,6 +501,11 @@ Public Class frmListTopGainers
         ctlInheritedList.ShowContextMenu = Not chkhistory.Checked
     End Sub
     Private Sub OnDataRecieve(ByVal Response As String)
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf OnDataRecieve), Response)
+            Return
+        End If
+
         'Adding following row as the controls is being changed from some other thread
         Control.CheckForIllegalCrossThreadCalls = False
 

@@ -298,12 +298,11 @@ Public Class frmListMostActiveByValue
                 End If
                 If incrementvalue > 0 AndAlso e.KeyCode = Keys.Down Then
                     ' Down subtracts 0.05 except when the value is exactly 0.05, so stepping stops
-                    ' there. From 0 it gives -0.05, and a further Down from a negative value
-                    ' clears the box. Up from "1" gives "1.05".
+                    ' there, and a step below 0 clears the box. Up from "1" gives "1.05".
                     If currentValue <> incrementvalue Then
                         Me.tbhigh.Text = CType(currentValue - incrementvalue, String)
                     End If
-                    If currentValue < 0 Then
+                    If currentValue - incrementvalue < 0 Then
                         Me.tbhigh.Text = ""
                     End If
                 ElseIf incrementvalue > 0 AndAlso e.KeyCode = Keys.Up Then
@@ -334,7 +333,7 @@ Public Class frmListMostActiveByValue
                     If currentValue <> incrementvalue Then
                         Me.tbLow.Text = CType(currentValue - incrementvalue, String)
                     End If
-                    If currentValue < 0 Then
+                    If currentValue - incrementvalue < 0 Then
                         Me.tbLow.Text = ""
                     End If
                 ElseIf incrementvalue > 0 AndAlso e.KeyCode = Keys.Up Then

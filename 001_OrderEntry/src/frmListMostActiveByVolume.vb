@@ -416,10 +416,9 @@ Public Class frmListMostActiveByVolume
         ' Each user gets a separate layout file: startup folder, slash, user id, then the file
         ' name constant.
         Dim FilePath As String = Application.StartupPath & a.fn.큁() & CType(Constants.General.UserId, String) & a.fn.큟큪()
-        Dim SR As StreamReader
         Try
             If File.Exists(FilePath) Then
-                SR = New StreamReader(FilePath)
+                Using SR As New StreamReader(FilePath)
 
                 Dim Str As String = SR.ReadLine()
                 ' Only the first line of the layout file is read. A line equal to Ticker.C_General
@@ -435,7 +434,7 @@ Public Class frmListMostActiveByVolume
                         Dim arcolumns As New ArrayList
                         'Enable list view updation
                         Me.ctlInheritedList.BeginUpdate()
-
+                        Try
                         For Each COLUMN As String In arr
                             Dim ActColumn As String() = COLUMN.Split(New Char() {","c})
                             If ActColumn.Length < 4 Then
@@ -466,26 +465,26 @@ Public Class frmListMostActiveByVolume
                                 End If
                             Next
                         Next
-                        'reflowing screen as all the columns are inserted now end updatation/invalidate the content. 
-                        Me.ctlInheritedList.EndUpdate()
+                        Finally
+                            'reflowing screen as all the columns are inserted now end updatation/invalidate the content. 
+                            Me.ctlInheritedList.EndUpdate()
+                        End Try
                         ' colheaders now lists only the headers found in the file, in file order.
                         Me.colheaders = arcolumns.ToArray(GetType(String))
                     End If
                 End If
-                SR.Close()
-                SR = Nothing
+                End Using
             Else
                 ' If the user has no layout file yet, the shared default is copied to the per-user
                 ' path and the method runs again to read it. Any exception, such as a failed copy
-                ' or a non-numeric order or width, ends the method silently and leaves the layout
-                ' as it was.
+                ' or a non-numeric order or width, ends the method and is logged.
                 File.Copy(Application.StartupPath & a.fn.큟큪(), FilePath)
 
                 ResetColumns()
             End If
 
         Catch ex As Exception
-
+            Infrastructure.Logger.WriteLog(ex.Message)
         End Try
 
     End Sub
@@ -523,7 +522,7 @@ Public Class frmListMostActiveByVolume
                     If Not dblTBValue = iIncrValue Then
                         tbhigh.Text = CType(dblTBValue - iIncrValue, String)
                     End If
-                    If dblTBValue < 0 Then
+                    If dblTBValue - iIncrValue < 0 Then
                         tbhigh.Text = a.fn.퀒()
                     End If
 
@@ -566,7 +565,7 @@ Public Class frmListMostActiveByVolume
                     If Not dblTBValue = iIncrValue Then
                         tbLow.Text = CType(dblTBValue - iIncrValue, String)
                     End If
-                    If dblTBValue < 0 Then
+                    If dblTBValue - iIncrValue < 0 Then
                         tbLow.Text = a.fn.퀒()
                     End If
 

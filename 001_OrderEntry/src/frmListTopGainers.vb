@@ -239,13 +239,12 @@ Public Class frmListTopGainers
 
 
             Dim mstrSettingStr As String, strColumn As String
-            Dim objSR As System.IO.StreamReader
 
             mstrSettingStr = Application.StartupPath & a.fn.큁() & Constants.General.UserId & a.fn.큟큪()
 
             If System.IO.File.Exists(mstrSettingStr) Then
 
-                objSR = New System.IO.StreamReader(mstrSettingStr)
+                Using objSR As New System.IO.StreamReader(mstrSettingStr)
                 strColumn = objSR.ReadLine()
 
                 If strColumn IsNot Nothing AndAlso strColumn.Trim() <> Constants.General.EMPTY Then
@@ -261,6 +260,7 @@ Public Class frmListTopGainers
                         arrModifiedColumns = New ArrayList()
                         ctlInheritedList.BeginUpdate()
                         Dim isError As Boolean
+                        Try
                         For Each column As String In arrValues
                             Dim arrcolumn As String()
                             arrcolumn = column.Split(",")
@@ -297,25 +297,26 @@ Public Class frmListTopGainers
 
                             End If
                         Next
-
-                        ctlInheritedList.EndUpdate()
+                        Finally
+                            ctlInheritedList.EndUpdate()
+                        End Try
                         ' Holds the matched headers in file order. OnDataRecieve falls back to all
                         ' headers only when this is still Nothing.
                         _arrFields = arrModifiedColumns.ToArray(GetType(String))
                     End If
                 End If
 
-                objSR.Close()
-                objSR = Nothing
+                End Using
             Else
                 ' The first time a user opens the screen, the default layout from the startup
                 ' folder is copied into the per-user file. The recursive call then applies it. If
-                ' the copy fails, the empty Catch leaves the layout unchanged.
+                ' the copy fails, the Catch logs it and leaves the layout unchanged.
                 System.IO.File.Copy(Application.StartupPath & a.fn.큟큪(), mstrSettingStr)
                 SaveMaxHistoricalColumns()
             End If
 
         Catch ex As Exception
+            Logger.WriteLog(ex.Message)
         End Try
 
     End Sub
@@ -350,9 +351,7 @@ Public Class frmListTopGainers
                     If (dblValue <> dblCValue) Then
                         tbhigh.Text = dblValue - dblCValue
                     End If
-                    ' The check uses the value before the step, so 0.03 becomes -0.02, and only
-                    ' the next Down clears the box.
-                    If dblValue < 0.0 Then
+                    If dblValue - dblCValue < 0.0 Then
                         tbhigh.Text = Constants.General.EMPTY
                     End If
                 ElseIf (dblCValue > 0) AndAlso (e.KeyCode = System.Windows.Forms.Keys.Up) Then
@@ -389,7 +388,7 @@ Public Class frmListTopGainers
                     If (dblValue <> dblCValue) Then
                         tbLow.Text = dblValue - dblCValue
                     End If
-                    If dblValue < 0.0 Then
+                    If dblValue - dblCValue < 0.0 Then
                         tbLow.Text = Constants.General.EMPTY
                     End If
                 ElseIf (dblCValue > 0) AndAlso (e.KeyCode = System.Windows.Forms.Keys.Up) Then

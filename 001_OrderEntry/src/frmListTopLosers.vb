@@ -246,7 +246,7 @@ Public Class frmListTopLosers
         Try
             Dim strColumnSorterFilePath As String = Application.StartupPath & a.fn.큁() & Constants.General.UserId & a.fn.큟큪()
             If File.Exists(strColumnSorterFilePath) Then
-                Dim sConfigReader As New StreamReader(strColumnSorterFilePath)
+                Using sConfigReader As New StreamReader(strColumnSorterFilePath)
                 'get the user config from the file
                 Dim sConfigString As String = sConfigReader.ReadLine()
                 If Not sConfigString Is Nothing AndAlso (Not sConfigString.Trim = a.fn.퀈()) Then
@@ -257,6 +257,7 @@ Public Class frmListTopLosers
                     If (arrConfig.Length > 0) Then
                         Dim alColumns As New ArrayList
                         Me.ctlInheritedList.BeginUpdate()
+                        Try
                         For Each columnOrderAndWidth As String In arrConfig
                             Dim confignameOrderAndWidth() = columnOrderAndWidth.Split(New Char() {","c})
                             If confignameOrderAndWidth.Length < 4 Then
@@ -293,12 +294,14 @@ Public Class frmListTopLosers
                                 End If
                             Next
                         Next
-                        Me.ctlInheritedList.EndUpdate()
+                        Finally
+                            Me.ctlInheritedList.EndUpdate()
+                        End Try
                         Me.varStrColumns = alColumns.ToArray(GetType(String))
                     End If
                 End If
                 sConfigReader.Close()
-                sConfigReader = Nothing
+                End Using
             Else
                 ' With no per-user file yet, the default file from the startup folder is copied
                 ' under the user's name. The call then repeats and takes the read branch.
@@ -306,6 +309,7 @@ Public Class frmListTopLosers
                 ReadUserConfiguration()
             End If
         Catch ex As Exception
+            Logger.WriteLog(ex.Message)
         End Try
     End Sub'ReadUserConfiguration
 
@@ -347,7 +351,7 @@ Public Class frmListTopLosers
 
                         Me.tbLow.Text = currentText - varstep
                     End If
-                    If currentText < 0.0 Then
+                    If currentText - varstep < 0.0 Then
                         Me.tbLow.Text = a.fn.퀒()
                     End If
                 ElseIf varstep > 0 AndAlso e.KeyCode = Keys.Up Then
@@ -382,7 +386,7 @@ Public Class frmListTopLosers
 
                         Me.tbhigh.Text = currentText - varstep
                     End If
-                    If currentText < 0.0 Then
+                    If currentText - varstep < 0.0 Then
                         Me.tbhigh.Text = a.fn.퀒()
                     End If
                 ElseIf varstep > 0 AndAlso e.KeyCode = Keys.Up Then
@@ -481,6 +485,10 @@ Public Class frmListTopLosers
     ''' if the response status is 0 else Error is shown
     ''' </summary>
     Private Sub OnTopLosersReceived(ByVal strResponse As String)
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf Me.OnTopLosersReceived), strResponse)
+            Return
+        End If
         System.Windows.Forms.Control.CheckForIllegalCrossThreadCalls = False
         Me.ctlInheritedList.ClearObjects()
         Dim recHelper As RecordHelper = New RecordHelper(strResponse)

@@ -338,7 +338,7 @@ Partial Public Class frmListTrades
                 End If
             End If
         Else
-            If Not mstrArguments(8) Is Nothing Then
+            If Not mstrArguments(8) Is Nothing AndAlso mstrArguments(8).Length > 0 Then
                 If mstrArguments(8).Length = 0 Then
                     mstrArguments(8) = strMemberId
                 End If

@@ -242,7 +242,7 @@ Partial Public Class frmListTrades
                     If pobjScript.Symbol.Trim().ToUpper() <> mstrFilterValues(2).Trim().ToUpper() Then lblnChanged = True
                 ElseIf pobjScript.MarketId > CDbl(Constants.General.MKT_EQUITY_VALUE) AndAlso pobjScript.MarketId <> CDbl(Constants.General.MKT_EGR_VALUE) AndAlso CType(pobjScript, Utilities.ContractBase).IsSpreadContract AndAlso pobjScript.Name.Trim().ToUpper() <> mstrFilterValues(2).Trim().ToUpper() Then
                     lblnChanged = True
-                ElseIf pobjScript.MarketId = CDbl(Constants.General.MKT_EQUITY_VALUE) OrElse pobjScript.MarketId = CDbl(Constants.General.MKT_EGR_VALUE) AndAlso pobjScript.Symbol.Trim().ToUpper() <> mstrFilterValues(2).Trim().ToUpper() Then
+                ElseIf (pobjScript.MarketId = CDbl(Constants.General.MKT_EQUITY_VALUE) OrElse pobjScript.MarketId = CDbl(Constants.General.MKT_EGR_VALUE)) AndAlso pobjScript.Symbol.Trim().ToUpper() <> mstrFilterValues(2).Trim().ToUpper() Then
                     lblnChanged = True
                 ElseIf pobjScript.Symbol.Trim().ToUpper().IndexOf(mstrFilterValues(2).Trim().ToUpper()) = -1 Then
                     lblnChanged = True

@@ -92,9 +92,9 @@ Public Class FrmMTMBlockedUser
         Me.Cursor = Cursors.WaitCursor
         Try
             Dim lobjRecordHelper As New RecordHelper(lstrResult)
-            ' Data rows start two records past ROW_DATA_START. Fields 5 to 7 of each row get the
-            ' same value substitution before display.
-            For lint As Integer = General.ROW_DATA_START + 2 To lobjRecordHelper.records.Length
+            ' Data rows start at ROW_DATA_START. Fields 5 to 7 of each row get the same value
+            ' substitution before display.
+            For lint As Integer = General.ROW_DATA_START To lobjRecordHelper.records.Length - 1
                 If lobjRecordHelper.getField(lint, 5) = a.fn.퀈() Then
                     lobjRecordHelper.setField(lint, 5, a.fn.퀈쿿())
                 End If

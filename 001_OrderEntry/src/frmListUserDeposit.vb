@@ -164,7 +164,7 @@ Partial Public Class frmListUserDeposit
 
                 ' In each data row, columns 2 to 5 that equal the reset value are replaced with
                 ' Account(0) before display.
-                For i As Integer = Constants.General.ROW_DATA_START + 2 To objRecordHelper.records.Length
+                For i As Integer = Constants.General.ROW_DATA_START To objRecordHelper.records.Length - 1
 
                     If objRecordHelper.getField(i, 2) = a.fn.퀈() Then objRecordHelper.setField(i, 2, a.fn.퀈쿿())
                     If objRecordHelper.getField(i, 3) = a.fn.퀈() Then objRecordHelper.setField(i, 3, a.fn.퀈쿿())

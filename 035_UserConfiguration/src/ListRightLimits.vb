@@ -357,7 +357,7 @@ Public Class ListRightLimits
         If CInt(rhResponse.getField(0, 0)) = 0 Then
             Me.ctlInheritedList.AutoAdjustSize = False
             ' In columns 5 to 9, an STR_ALL value is shown to the user as STR_OPEN.
-            For intLoopCounter As Integer = Constants.General.ROW_DATA_START To rhResponse.records.Length
+            For intLoopCounter As Integer = Constants.General.ROW_DATA_START To rhResponse.records.Length - 1
                 If (rhResponse.getField(intLoopCounter, 5) = STR_ALL) Then
                     rhResponse.setField(intLoopCounter, 5, STR_OPEN)
                 End If

@@ -353,7 +353,7 @@ Partial Public Class ListRiskPreferences
         If (CInt(records.getField(0, NumericConstants.ZERO))) = 0 Then ' Value greater than zero implies errors
 
             ' A blank in columns 2 to 4 is displayed as the ALL text.
-            For rowsCount As Integer = Constants.General.ROW_DATA_START To records.records.Length
+            For rowsCount As Integer = Constants.General.ROW_DATA_START To records.records.Length - 1
 
                 If records.getField(rowsCount, 2) = MagicLibrary.MagicNumbers.EMPTYSTRING Then
                     records.setField(rowsCount, 2, ResourceConstants.ALL)

@@ -71,6 +71,7 @@ Public Class frmLockTerminal
                 ApplicationData.TransactionPasword = txtPassword.Text.Trim
             End If
         Catch ex As Exception
+            CommonDialog.MyMessage.Show(ex.Message, ApplicationData.gaoConstString, Me.Text, CommonDialog.CustomDialogIcons.Error)
         End Try
     End Sub
 

@@ -567,6 +567,7 @@ Partial Public Class frmLogin
         ConPasswordTextBox.ForeColor = System.Drawing.SystemColors.ControlText
         ConPasswordTextBox.Location = New System.Drawing.Point(180, 5)
         ConPasswordTextBox.Name = a.fn.큜큈()
+        ConPasswordTextBox.PasswordChar = "*"c
         ConPasswordTextBox.Size = New System.Drawing.Size(158, 20)
         ConPasswordTextBox.TabIndex = 0
         '
@@ -699,6 +700,7 @@ Partial Public Class frmLogin
         Me.txtPwd1.Location = New System.Drawing.Point(147, 35)
         Me.txtPwd1.MaxLength = 10
         Me.txtPwd1.Name = a.fn.큰퀫()
+        Me.txtPwd1.PasswordChar = "*"c
         Me.txtPwd1.Size = New System.Drawing.Size(152, 20)
         Me.txtPwd1.TabIndex = 3
         '

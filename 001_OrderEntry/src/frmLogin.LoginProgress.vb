@@ -18,16 +18,19 @@ Partial Public Class frmLogin
                 jb.Step = 1
                 jb.Maximum = 100
                 ' From zero, 100 steps of 10 ms take about one second; PerformStep stops at
-                ' Maximum, ending the loop.
-                Do
-                    jb.PerformStep()
-                    System.Threading.Thread.Sleep(10)
-                    If (jb.Value = jb.Maximum) Then
-                        jb.Value = 0
-                        Me.Invalidate()
-                        Exit Do
-                    End If
-                Loop
+                ' Maximum, ending the timer.
+                Dim tmr As New System.Windows.Forms.Timer()
+                tmr.Interval = 10
+                AddHandler tmr.Tick, Sub(s As Object, e As EventArgs)
+                                         jb.PerformStep()
+                                         If (jb.Value = jb.Maximum) Then
+                                             jb.Value = 0
+                                             Me.Invalidate()
+                                             tmr.Stop()
+                                             tmr.Dispose()
+                                         End If
+                                     End Sub
+                tmr.Start()
             End If
         End If
     End Sub

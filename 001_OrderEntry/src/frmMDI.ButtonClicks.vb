@@ -378,7 +378,7 @@ Partial Public Class frmMDI
             objWriter = New StreamWriter(mstrGridFilePath)
             ' A blank first line falls back to the Light_Blue theme, so the grid files never get
             ' an empty theme name.
-            If (strThemeName.Trim() = Constants.General.EMPTY_STRING) Then
+            If (strThemeName Is Nothing OrElse strThemeName.Trim() = Constants.General.EMPTY_STRING) Then
                 strThemeName = Constant.ThemeConst.Light_Blue
             End If
             objWriter.WriteLine(strThemeName)
@@ -426,16 +426,19 @@ Partial Public Class frmMDI
             objSR1.Close()
         End If
 
-        ' An empty or whitespace-only grid file ends here, so no font entry is written.
-        If String.IsNullOrEmpty(sTemp.Trim) Then
+        ' An empty or whitespace-only grid file, or no grid font, ends here, so no font entry is written.
+        If String.IsNullOrEmpty(sTemp.Trim) OrElse gridFont Is Nothing Then
             Return
         End If
 
         Dim ArrStr As String() = sTemp.Split("|"c)
+        If ArrStr.Length <= 40 Then
+            Return
+        End If
         ' Slot 40 of the pipe-split settings gets the grid font as name|size|bold|italic.
         ' CInt(True) is -1, so a bold, non-italic 9pt Arial gives "Arial|9|-1|0".
         ArrStr.SetValue(gridFont.Name & Constants.General.PIPE_SIGN & gridFont.Size & Constants.General.PIPE_SIGN & CInt(gridFont.Bold) & Constants.General.PIPE_SIGN & CInt(gridFont.Italic), 40)
-        Dim FinalStr As String = String.Join(Constants.General.NEW_LINE, ArrStr)
+        Dim FinalStr As String = String.Join(Constants.General.PIPE_SIGN, ArrStr)
         Dim SelectedTheme As String = Constants.General.EMPTY_STRING
         Dim sw As StreamWriter = Nothing
 

@@ -116,7 +116,7 @@ Partial Public Class frmMDI
             Me.Cursor = Cursors.WaitCursor
             tradeBook = New frmInstitutionalClients
             If glngCallPlacement = True Then
-                If tradeBook Is Nothing Then tradeBook.Owner = gobjMDI
+                If tradeBook.Owner Is Nothing Then tradeBook.Owner = gobjMDI
             End If
             Try
                 tradeBook.MdiParent = Me
@@ -220,14 +220,18 @@ Partial Public Class frmMDI
     ''' the startup folder and unpacks it. Errors are logged with C_SLBPOS_ERROR and not rethrown.
     ''' </summary>
     Private Sub DownloadSLBPOSData()
+        Dim oRes As System.Net.HttpWebResponse = Nothing
+        Dim oResStream As System.IO.Stream = Nothing
+        Dim oFileStream As System.IO.FileStream = Nothing
         Try
             Dim strDownloadUrl As String = String.Empty
             Dim objAppReader As New System.Configuration.AppSettingsReader
             Dim startWith As String = C_SBLPOS_FILE_NAME
             Dim strFileName As String = String.Empty
             ' Only the first matching CSV is deleted. Its name stays in strFileName and is handed
-            ' to the unzip step, which passes that same name on after extraction. When no file
-            ' matches, strFileName stays empty.
+            ' to the unzip step, which passes that same name on after extraction, or the first
+            ' extracted entry's name when it is empty. When no file matches, strFileName stays
+            ' empty.
             Dim filesInFolder As String() = IO.Directory.GetFiles(Application.StartupPath, startWith & C_DOT & C_CSV_FILE,
                                                     IO.SearchOption.TopDirectoryOnly)
             For Each fileName As String In filesInFolder
@@ -239,7 +243,6 @@ Partial Public Class frmMDI
             Next
 
             Dim oExcep As System.Net.HttpWebRequest
-            Dim oRes As System.Net.HttpWebResponse
             strDownloadUrl = C_SLB_POS_DOWNLOAD_URL
             Dim strDestinationFile As String = Application.StartupPath & C_DEST_SLB_POS_FILE_NAME
 
@@ -252,7 +255,7 @@ Partial Public Class frmMDI
             ' deleted by then.
             oRes = oExcep.GetResponse()
 
-            Dim oResStream As System.IO.Stream = oRes.GetResponseStream()
+            oResStream = oRes.GetResponseStream()
 
             ' ContentLength is a Long. With Option Strict Off it narrows to Integer implicitly and
             ' throws OverflowException above Integer.MaxValue, which the outer Catch logs.
@@ -275,10 +278,18 @@ Partial Public Class frmMDI
                 iNumBytesToRead -= iNumBytesJustRead
             End While
 
-            Dim oFileStream As System.IO.FileStream = New System.IO.FileStream(strDestinationFile,
+            oFileStream = New System.IO.FileStream(strDestinationFile,
                         System.IO.FileMode.OpenOrCreate, System.IO.FileAccess.Write)
 
             oFileStream.Write(bBuffer, 0, iNumBytesRead)
+            If iResSize < 0 Then
+                Dim bChunk(1023) As Byte
+                Dim iChunkRead As Integer = oResStream.Read(bChunk, 0, bChunk.Length)
+                While iChunkRead > 0
+                    oFileStream.Write(bChunk, 0, iChunkRead)
+                    iChunkRead = oResStream.Read(bChunk, 0, bChunk.Length)
+                End While
+            End If
 
             oResStream.Close()
             oFileStream.Close()
@@ -287,6 +298,10 @@ Partial Public Class frmMDI
             UnZip_SLBPOS_Data(strDestinationFile, C_BLANK, 1024, strFileName)
         Catch ex As Exception
             Logger.WriteLog(C_SLBPOS_ERROR + ex.Message)
+        Finally
+            If Not oFileStream Is Nothing Then oFileStream.Close()
+            If Not oResStream Is Nothing Then oResStream.Close()
+            If Not oRes Is Nothing Then oRes.Close()
         End Try
     End Sub
 
@@ -315,7 +330,9 @@ Partial Public Class frmMDI
                         Logger.WriteLog(C_SLBPOS_UNZIP_ERROR + theEntry.Name)
                         Exit Sub
                     End If
+                    If Not objOutputStream Is Nothing Then objOutputStream.Close()
                     objOutputStream = New FileStream(strEntryPath, FileMode.Create, FileAccess.Write)
+                    If String.IsNullOrEmpty(fileName) Then fileName = theEntry.Name
                     Do
                         ' Read returns 0 at the end of the current entry, not of the archive.
                         ' GetNextEntry then moves to the next entry and returns Nothing after the
@@ -365,7 +382,7 @@ Partial Public Class frmMDI
         If lobjFrmRightLimits Is Nothing OrElse lobjFrmRightLimits.IsDisposed Then
             lobjFrmRightLimits = New frmListRightLimits
             If glngCallPlacement = True Then
-                If lobjFrmRightLimits Is Nothing Then lobjFrmRightLimits.Owner = gobjMDI
+                If lobjFrmRightLimits.Owner Is Nothing Then lobjFrmRightLimits.Owner = gobjMDI
             End If
             lobjFrmRightLimits.WindowState = FormWindowState.Normal
         End If

@@ -237,16 +237,15 @@ Partial Public Class frmMDI
                     Case MessageIdentifiers.MESSAGE_LOGOUT_TEXT
                         lobjRecordHelper = New RecordSplitter.RecordHelper(pobjMessageArrivedEventArgs.MessageString)
 
-                        ' LoginDone is cleared for every logout broadcast before the user id in
-                        ' field 1 is compared, so the flag drops even when the logout names
-                        ' another user.
-                        gobjUserConfiguration.LoginDone = False
+                        ' LoginDone is cleared only when the user id in field 1 matches the
+                        ' current user.
 
                         Dim lngUserIdFromBroadCastMsg As Long
                         ' A non-numeric user id makes CLng throw. The outer Catch logs it, and no
                         ' logout is performed.
                         lngUserIdFromBroadCastMsg = CLng(lobjRecordHelper.getField(0, 1))
                         If lngUserIdFromBroadCastMsg = gobjUserConfiguration.UserId Then
+                            gobjUserConfiguration.LoginDone = False
 
                             Dim uiLogOffDelegate As LogOffDelegate = AddressOf Me.LogOut
                             Dim lstrresult As IAsyncResult = Me.BeginInvoke(uiLogOffDelegate, New Object() {4, lobjRecordHelper.getField(0, 3) & ExWm_ForceLogOutMessageString, True})
@@ -655,7 +654,7 @@ Partial Public Class frmMDI
                 If Not String.IsNullOrWhiteSpace(objUpdateNetPositionData.objNewRecordHelper.getField(0, 47)) Then
                     objStructLTP.ClosePrice = CDec(objUpdateNetPositionData.objNewRecordHelper.getField(0, 47))
                 End If
-                If Not ZALRORO.CurrentMarketByPrice.mobjLTPDataHash.ContainsKey(lstrScripExchToken.Trim) Then
+                If Not ZALRORO.CurrentMarketByPrice.mobjLTPDataHash.ContainsKey(lstrScripExchToken) Then
                     ZALRORO.CurrentMarketByPrice.mobjLTPDataHash.Add(lstrScripExchToken, objStructLTP)
                 Else
                     ZALRORO.CurrentMarketByPrice.mobjLTPDataHash(lstrScripExchToken) = objStructLTP

@@ -373,13 +373,14 @@ Partial Public Class frmMDI
         ' handler.
         If keyData = (Keys.Control Or Keys.Back Or Keys.LButton) Then
             If IsChatFormActive(False) = False Then
-                MyBase.ProcessCmdKey(msg, keyData)
+                Return MyBase.ProcessCmdKey(msg, keyData)
             Else
                 ToggleChatForm(False)
+                Return True
             End If
 
         End If
-
+        Return MyBase.ProcessCmdKey(msg, keyData)
     End Function
 
 #Region "Recursive Stuff"
@@ -423,6 +424,10 @@ Partial Public Class frmMDI
     Public Sub ReConnectServer(ByVal pobjEvent As System.Windows.Forms.KeyEventArgs)
         Try
             lblnAutoReconnect = False
+            If Not mobjReConnectTimer Is Nothing Then
+                mobjReConnectTimer.Stop()
+                mobjReConnectTimer.Dispose()
+            End If
             mobjReConnectTimer = New System.Windows.Forms.Timer
             mobjReConnectTimer.Interval = RECONNECT_DISABLE_TIME
             AddHandler mobjReConnectTimer.Tick, AddressOf ReconnectTimer_Tick
@@ -557,12 +562,13 @@ Partial Public Class frmMDI
             End If
 
             ' Unlike the other report openers, OpenReport runs here only when the form was not
-            ' disposed. Any exception ends the call without a log entry.
+            ' disposed. Any exception ends the call and is written to the log.
             If frm.IsDisposed = False Then
                 frm.Show()
                 frm.OpenReport()
             End If
         Catch ex As Exception
+            Logger.WriteLog("OpenELRANIXStocks : " & ex.Message)
 
         End Try
     End Sub
@@ -617,6 +623,7 @@ Partial Public Class frmMDI
         procStartInfo.FileName = ChromeExecName
         p.StartInfo = procStartInfo
         p.Start()
+        p.Dispose()
     End Sub
 
     Private Sub OpenContractMCX(ByVal e As System.Windows.Forms.KeyEventArgs)

@@ -114,6 +114,7 @@ Partial Public Class frmMDI
                     UpdateChanges(pstrDBFileName, lngDBFileSize, dtmDBFileModifiedDate, pobjConnection)
                 End If
             End If
+            CopyDataBases = True
         Else   ''DB Does not exists and Return false.
             MyMessage.Show(constNoDatabaseError, gobjMDI.Text, constMessageError, CustomDialogIcons.Information)
             LogOut(3, EMPTY_STRING, True)
@@ -155,11 +156,13 @@ Partial Public Class frmMDI
                                 ExecuteInsertQuery(pObjConnection, ModifiedCreateQuery(lstrCreateQuery))
                             End If
                         Catch ex As Exception
+                            Infrastructure.Logger.WriteLog(LogEventIDConstants.MDIConstants.LOG_EXCEPTION & ex.Message)
                         End Try
                     End If
                 Next
             End If
         Catch ex As Exception
+            Infrastructure.Logger.WriteLog(LogEventIDConstants.MDIConstants.LOG_EXCEPTION & ex.Message)
         Finally
             If lobjCommand IsNot Nothing Then
                 lobjCommand.Dispose()
@@ -227,6 +230,7 @@ Partial Public Class frmMDI
                 End Try
             Loop
         Catch ex As Exception
+            Infrastructure.Logger.WriteLog(LogEventIDConstants.MDIConstants.LOG_EXCEPTION & ex.Message)
         Finally
             If objLiteReader IsNot Nothing Then
                 objLiteReader.Close()
@@ -249,7 +253,7 @@ Partial Public Class frmMDI
                 pobjCommand.CommandText = ConstCreateCommand & strTableName & ConstInitialCommand
                 pobjCommand.ExecuteNonQuery()
 
-                pobjCommand.CommandText = ConstInsertCommand & strTableName & ConstInsertCommand1 & plngFileSize & VALUES_COMMA & System.DateTime.Parse(pdtmModifiedDate.ToString(constDateTimeformat)) & ConstInsertCommand2
+                pobjCommand.CommandText = ConstInsertCommand & strTableName & ConstInsertCommand1 & plngFileSize & VALUES_COMMA & pdtmModifiedDate.ToString(constDateTimeformat) & ConstInsertCommand2
                 pobjCommand.ExecuteNonQuery()
                 pblnmodified = True
             Else
@@ -316,6 +320,8 @@ Partial Public Class frmMDI
                 objCommand.CommandText = ConstInsertCommand & strTableName & ConstInsertCommand1 & plngFileSize & VALUES_COMMA & DateTime.Parse(pdtmModifiedDate).ToString(constDateTimeformat) & ConstInsertCommand2
             Else
                 objCommand.CommandText = ConstDropCommand & strTableName
+                objCommand.ExecuteNonQuery()
+                objCommand.CommandText = ConstCreateCommand & strTableName & ConstCreateCommand1
                 objCommand.ExecuteNonQuery()
                 objCommand.CommandText = ConstInsertCommand & strTableName & ConstInsertCommand1 & plngFileSize & VALUES_COMMA & DateTime.Parse(pdtmModifiedDate).ToString(constDateTimeformat) & ConstInsertCommand2
             End If

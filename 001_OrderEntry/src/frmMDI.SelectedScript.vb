@@ -232,14 +232,13 @@ Partial Public Class frmMDI
                                 objScript = mMongoDBDetails.GetScript(Int32.Parse(strExchange), CLng(strInstrument), Int32.Parse(strMarket))
 
                                 If Not objScript Is Nothing Then
-                                    ' The settings lookup uses the whole pstrKeysTEM string as
-                                    ' passed, not the current entry. With several '~'-separated
-                                    ' entries the joined string is the key. When the caller passed
-                                    ' no keys, it is the key built above.
-                                    If DefaultOrderSettings.mobjScripWiseOrdSett.ContainsKey(pstrKeysTEM) Then
+                                    ' The settings lookup uses the current '~'-separated entry as
+                                    ' the key. When the caller passed no keys, it is the key built
+                                    ' above.
+                                    If DefaultOrderSettings.mobjScripWiseOrdSett.ContainsKey(strKeys(I)) Then
 
                                         objScript.IsDefaultOrdSettings = True
-                                        lstructOrdValues = DefaultOrderSettings.mobjScripWiseOrdSett(pstrKeysTEM)
+                                        lstructOrdValues = DefaultOrderSettings.mobjScripWiseOrdSett(strKeys(I))
 
                                     Else
                                         objScript.IsDefaultOrdSettings = False
@@ -252,10 +251,10 @@ Partial Public Class frmMDI
 
 
                                 If Not objScript Is Nothing Then
-                                    If DefaultOrderSettingsSqlite.mobjScripWiseOrdSett.ContainsKey(pstrKeysTEM) Then
+                                    If DefaultOrderSettingsSqlite.mobjScripWiseOrdSett.ContainsKey(strKeys(I)) Then
 
                                         objScript.IsDefaultOrdSettings = True
-                                        lstructOrdValues = DefaultOrderSettingsSqlite.mobjScripWiseOrdSett(pstrKeysTEM)
+                                        lstructOrdValues = DefaultOrderSettingsSqlite.mobjScripWiseOrdSett(strKeys(I))
 
                                     Else
                                         objScript.IsDefaultOrdSettings = False
@@ -295,16 +294,17 @@ Partial Public Class frmMDI
                             lobjOrderInfo = lobjrepoorderentry
 
                         Else
+                            cntBase = Nothing
                             If strExchange <> Constants.General.NA_VALUE AndAlso strInstrument <> Constants.General.NA_VALUE AndAlso strMarket <> Constants.General.NA_VALUE Then
                                 If mblnIsFromMongoDB OrElse mblnIsFromMongoDB Then
 
                                     cntBase = mMongoDBDetails.GetScript(Int32.Parse(strExchange), CLng(strInstrument), Int32.Parse(strMarket))
 
                                     If Not cntBase Is Nothing Then
-                                        If DefaultOrderSettings.mobjScripWiseOrdSett.ContainsKey(pstrKeysTEM) Then
+                                        If DefaultOrderSettings.mobjScripWiseOrdSett.ContainsKey(strKeys(I)) Then
 
                                             cntBase.IsDefaultOrdSettings = True
-                                            lstructOrdValues = DefaultOrderSettings.mobjScripWiseOrdSett(pstrKeysTEM)
+                                            lstructOrdValues = DefaultOrderSettings.mobjScripWiseOrdSett(strKeys(I))
 
                                         Else
                                             cntBase.IsDefaultOrdSettings = False
@@ -325,10 +325,10 @@ Partial Public Class frmMDI
                                     End If
 
                                     If Not cntBase Is Nothing Then
-                                        If DefaultOrderSettingsSqlite.mobjScripWiseOrdSett.ContainsKey(pstrKeysTEM) Then
+                                        If DefaultOrderSettingsSqlite.mobjScripWiseOrdSett.ContainsKey(strKeys(I)) Then
 
                                             cntBase.IsDefaultOrdSettings = True
-                                            lstructOrdValues = DefaultOrderSettingsSqlite.mobjScripWiseOrdSett(pstrKeysTEM)
+                                            lstructOrdValues = DefaultOrderSettingsSqlite.mobjScripWiseOrdSett(strKeys(I))
 
                                         Else
                                             cntBase.IsDefaultOrdSettings = False
@@ -420,7 +420,7 @@ Partial Public Class frmMDI
                             If ExchangeDictionary.GetMarketId(lobjOrderInfo.Market) = Constants.General.MKT_CURRENCY_VALUE Then
                                 If strprice <> Constants.General.NA_VALUE Then CType(lobjOrderInfo, DerivativesOrderInfo).Price = FormatNumber(strprice, 4)
                                 If pblnFetchBuyNSell Then
-                                    CType(lobjOrderInfo, DerivativesOrderInfo).TriggerPrice = FormatNumber(strTriggerPrice, 4)
+                                    If strTriggerPrice <> Constants.General.NA_VALUE Then CType(lobjOrderInfo, DerivativesOrderInfo).TriggerPrice = FormatNumber(strTriggerPrice, 4)
                                 End If
                             Else
                                 CType(lobjOrderInfo, DerivativesOrderInfo).Price = strprice

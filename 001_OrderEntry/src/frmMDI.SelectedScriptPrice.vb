@@ -219,7 +219,7 @@ Partial Public Class frmMDI
                             lstrTokens = objFivelevelMBPwithLTQ.TokenString.Split("~")
                         End If
                     End If
-                    If lstrTokens.Length > 0 Then
+                    If lstrTokens IsNot Nothing AndAlso lstrTokens.Length > 0 Then
                         ' Only the first "~" token is used. Within it, "|" field 0 is the script
                         ' code, field 2 the exchange and field 4 the value passed to
                         ' GetExchangeId.

@@ -237,6 +237,7 @@ Partial Public Class frmMDI
         guidAction = 큖큸
         WinVerifyTrust(ptr, guidAction, windowsTrustData)
         ' Freed only after the second call, since both calls read the block through 퀄퀤.
+        Marshal.DestroyStructure(trustDataPtr, GetType(cf))
         Marshal.FreeHGlobal(trustDataPtr)
 
         Return (result = 0)

@@ -23,6 +23,7 @@ Partial Public Class frmMDI 'The mdi containing all the forms
     Dim mblnIsOpentab As Boolean
     Public msgtype As Boolean
     Dim miHelpApplictionProcessId As Integer
+    Dim mdtHelpApplicationStartTime As DateTime
 
 #Region "MCX Contract Search"
     Private Sub MenuItem12_Click(ByVal sender As Object, ByVal e As EventArgs)
@@ -210,7 +211,7 @@ Partial Public Class frmMDI 'The mdi containing all the forms
         If miHelpApplictionProcessId > 0 Then
             Try
                 Dim appProcess As Process = System.Diagnostics.Process.GetProcessById(miHelpApplictionProcessId)
-                If (Not appProcess Is Nothing) Then
+                If (Not appProcess Is Nothing) AndAlso appProcess.StartTime = mdtHelpApplicationStartTime Then
                     appProcess.Kill()
                 Else
                     miHelpApplictionProcessId = 0
@@ -229,6 +230,11 @@ Partial Public Class frmMDI 'The mdi containing all the forms
         ' With Wait set to False, Shell returns at once with the new process id, which is kept so
         ' the next call can close this instance.
         miHelpApplictionProcessId = Shell(HELP_COMMAND_PREFIX & Application.StartupPath & BACKWARD_SLASH & strExeName, AppWinStyle.MaximizedFocus, False)
+        Try
+            mdtHelpApplicationStartTime = System.Diagnostics.Process.GetProcessById(miHelpApplictionProcessId).StartTime
+        Catch ex As Exception
+            mdtHelpApplicationStartTime = DateTime.MinValue
+        End Try
     End Sub
 #End Region
 
@@ -359,7 +365,10 @@ Partial Public Class frmMDI 'The mdi containing all the forms
     Public Sub UpdateIndexForms(ByVal pstrBroadCastMsg As String)
         'update index form every time a new record arrives
         Try
-            CheckForIllegalCrossThreadCalls = False
+            If Me.InvokeRequired Then
+                Me.BeginInvoke(New Action(Of String)(AddressOf UpdateIndexForms), pstrBroadCastMsg)
+                Exit Sub
+            End If
             If g_frmINDXINFO IsNot Nothing Then
                 ' The message is forwarded only while the index form is visible.
                 If g_frmINDXINFO.Visible Then g_frmINDXINFO.MessageArrived(pstrBroadCastMsg)

@@ -23,6 +23,7 @@ Partial Public Class frmMDI
         End Get
     End Property
     Private pidDefaultSPReport As Integer
+    Private mdtDefaultSPReportStartTime As DateTime
     Private blnIsLogin As Boolean
 
 
@@ -221,7 +222,7 @@ Partial Public Class frmMDI
                 ' closed the viewer. The catch then clears the stored id, and a new viewer is
                 ' launched either way.
                 Dim proc As Process = Diagnostics.Process.GetProcessById(pidDefaultSPReport)
-                If Not proc Is Nothing Then
+                If Not proc Is Nothing AndAlso proc.StartTime = mdtDefaultSPReportStartTime Then
                     proc.Kill()
                 Else
                     pidDefaultSPReport = 0
@@ -233,6 +234,11 @@ Partial Public Class frmMDI
         ' Shell returns the new process id, which is kept so the next call can kill this viewer
         ' before opening another one.
         pidDefaultSPReport = Shell(strAcrobatReader & Windows.Forms.Application.StartupPath & pathSeperator & strFileName, AppWinStyle.MaximizedFocus)
+        Try
+            mdtDefaultSPReportStartTime = Diagnostics.Process.GetProcessById(pidDefaultSPReport).StartTime
+        Catch ex As Exception
+            mdtDefaultSPReportStartTime = DateTime.MinValue
+        End Try
 
     End Sub
 

@@ -170,13 +170,13 @@ Partial Public Class frmMDI
                                             ' equals the main form's name.
                                             If objTargetForm.GetType().FullName <> Me.Name Then CType(objTargetForm, GUI.cmpForm).SetFormDetails()
                                             If objKeyMapping IsNot Nothing AndAlso objKeyMapping.KeyData = (Keys.Control Or Keys.F8) Then
-                                                If IsOwnOrdersFiltered Then
+                                                If IsOwnTradesFiltered Then
                                                     If objTargetForm.GetType().FullName = "ListTradesFormName" Then CType(objTargetForm, frmListTrades).IsOwnFiltered = False
                                                 Else
                                                     If objTargetForm.GetType().FullName = "ListTradesFormName" Then CType(objTargetForm, frmListTrades).IsOwnFiltered = True
                                                 End If
                                             ElseIf objKeyMapping IsNot Nothing AndAlso objKeyMapping.KeyData = Keys.F8 Then
-                                                If IsOwnOrdersFiltered Then
+                                                If IsOwnTradesFiltered Then
                                                     If objTargetForm.GetType().FullName = "ListTradesFormName" Then CType(objTargetForm, frmListTrades).IsOwnFiltered = True
                                                 Else
                                                     If objTargetForm.GetType().FullName = "ListTradesFormName" Then CType(objTargetForm, frmListTrades).IsOwnFiltered = False
@@ -212,7 +212,7 @@ Partial Public Class frmMDI
                             End If
                             ' These list forms always count as shown, so they are never added as
                             ' tab pages below.
-                            If CType(objTargetForm, Form).Name = "ListOrdersFormName" OrElse CType(objTargetForm, Form).Name = "ListTradesFormName" OrElse CType(objTargetForm, Form).Name = "ListFormAName" OrElse CType(objTargetForm, Form).Name = "ListFormBName" Then blnIsFormShown = True
+                            If objTargetForm IsNot Nothing AndAlso (CType(objTargetForm, Form).Name = "ListOrdersFormName" OrElse CType(objTargetForm, Form).Name = "ListTradesFormName" OrElse CType(objTargetForm, Form).Name = "ListFormAName" OrElse CType(objTargetForm, Form).Name = "ListFormBName") Then blnIsFormShown = True
                             ' The method runs on the resolved target when there is one. Otherwise
                             ' it runs on the main form if the main form's mapping was used, and on
                             ' the active child if not.
@@ -234,13 +234,13 @@ Partial Public Class frmMDI
                                 ' Forms opened in a tab, and the main form, skip SetFormDetails.
                                 If objForm.GetType().FullName <> Me.Name AndAlso Not CType(objForm, GUI.cmpForm).IS_OpenInTab Then CType(objForm, GUI.cmpForm).SetFormDetails()
                                 If objKeyMapping IsNot Nothing AndAlso objKeyMapping.KeyData = (Keys.Control Or Keys.F8) Then
-                                    If IsOwnOrdersFiltered Then
+                                    If IsOwnTradesFiltered Then
                                         If objForm.GetType().FullName = "ListTradesFormName" Then CType(objForm, frmListTrades).IsOwnFiltered = False
                                     Else
                                         If objForm.GetType().FullName = "ListTradesFormName" Then CType(objForm, frmListTrades).IsOwnFiltered = True
                                     End If
                                 ElseIf objKeyMapping IsNot Nothing AndAlso objKeyMapping.KeyData = Keys.F8 Then
-                                    If IsOwnOrdersFiltered Then
+                                    If IsOwnTradesFiltered Then
                                         If objForm.GetType().FullName = "ListTradesFormName" Then CType(objForm, frmListTrades).IsOwnFiltered = True
                                     Else
                                         If objForm.GetType().FullName = "ListTradesFormName" Then CType(objForm, frmListTrades).IsOwnFiltered = False
@@ -400,7 +400,7 @@ Partial Public Class frmMDI
             objfrmUploadBulkOrders.Show()
             ' The exchange is set only for values other than "EQ-". A value containing "EQ-" first
             ' loses its last character.
-            If (Not lstrSecond = "EQ-") Then
+            If (lstrSecond IsNot Nothing AndAlso Not lstrSecond = "EQ-") Then
                 If (lstrSecond.Contains("EQ-")) Then
                     lstrSecond = lstrSecond.Substring(0, lstrSecond.Length - 1)
                 End If
@@ -521,6 +521,7 @@ Partial Public Class frmMDI
         Dim objfrmDownloadClientMaster = New frmDownloadClientMaster
         ' This screen is modal and has no single-instance check, so each call opens a new dialog.
         objfrmDownloadClientMaster.ShowDialog()
+        objfrmDownloadClientMaster.Dispose()
     End Sub
 
     Public Sub OpenDownloadServerMW(ByVal pobjEvents As System.Windows.Forms.KeyEventArgs)

@@ -700,12 +700,12 @@ Partial Public Class frmMDI
     Public Sub OpenMarketWatch(ByVal pintNewMarketwatchId As Integer, ByVal pstrNewMarketName As String, Optional ByVal IS_FixedMW As Boolean = False)
         Dim lfrmMultiLegMW As New frmMultiLegMW
         lfrmMultiLegMW.MdiParent = CurrentInstance
-        lfrmMultiLegMW.MarketWatchId = CLng(pblnLoginDetails.DefaultMWID)
+        lfrmMultiLegMW.MarketWatchId = CLng(pintNewMarketwatchId)
         lfrmMultiLegMW.FormBorderStyle = FormBorderStyle.None
         lfrmMultiLegMW.ISFixedMW = IS_FixedMW
         lfrmMultiLegMW.Text = pstrNewMarketName
         lfrmMultiLegMW.Show()
-        lfrmMultiLegMW.LoadMultiLegMW(CInt(pblnLoginDetails.DefaultMWID))
+        lfrmMultiLegMW.LoadMultiLegMW(pintNewMarketwatchId)
 
         MarketWatchinstance.Add(lfrmMultiLegMW)
     End Sub

@@ -363,9 +363,7 @@ lblnLoop:
             ' goes into gfrmMarketWatch only after LoadMultiLegMW succeeds.
             Dim lfrmMarketWatch As New frmMultiLegMW
             lfrmMarketWatch.MdiParent = gfrmMDIMain
-            ' MarketWatchId always comes from the login's default ID, while pintMarketWatchID is
-            ' only passed to LoadMultiLegMW.
-            lfrmMarketWatch.MarketWatchId = CLng(gobjUtilityLoginDetails.DefaultMWID)
+            lfrmMarketWatch.MarketWatchId = CLng(pintMarketWatchID)
             lfrmMarketWatch.FormBorderStyle = FormBorderStyle.None
             lfrmMarketWatch.Text = lstrName
             lfrmMarketWatch.Show()

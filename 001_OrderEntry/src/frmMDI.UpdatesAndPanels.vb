@@ -50,6 +50,7 @@ Partial Public Class frmMDI
         Dim files2 As String = Constants.General.DATABASE_SCREENS & a.fn.큳큥()
         Dim compfilescrn1 As String = Constants.General.DATABASE_SCREENS & a.fn.퀶퀆()
         Dim compfile2 As String = Constants.General.DATABASE_MASTERS & a.fn.퀶퀆()
+        Dim Client As WebClient = Nothing
         Try
 
             Me.Cursor = Cursors.WaitCursor
@@ -59,7 +60,7 @@ Partial Public Class frmMDI
                 UpdateServer = a.fn.퀈()
                 Exit Function
             End If
-            Dim Client As WebClient = New WebClient()
+            Client = New WebClient()
             Dim proxyURL As WebProxy = WebProxy.GetDefaultProxy()
             If proxyURL IsNot Nothing Then
                 If proxyURL.Address IsNot Nothing Then
@@ -137,6 +138,8 @@ Partial Public Class frmMDI
             Me.Cursor = Cursors.Default
             returnMessage = a.fn.퀶퀎()
             AddMessageToMessageBoard(returnMessage)
+        Finally
+            If Client IsNot Nothing Then Client.Dispose()
         End Try
         Return returnMessage
     End Function
@@ -170,6 +173,7 @@ Partial Public Class frmMDI
                     entry = zipInputStream.GetNextEntry()
                 Catch exp As Exception
                     Logger.WriteLog(a.fn.퀸퀏() & entry.Name)
+                    If fileStreamIn IsNot Nothing Then fileStreamIn.Close()
                     unzipResult = False
                     entry = zipInputStream.GetNextEntry()
                 End Try
@@ -513,6 +517,7 @@ Partial Public Class frmMDI
                 mstarobj.OpenReport()
             End If
         Catch ex As Exception
+            Logger.WriteLog("OpenMstarReportForm : " & ex.Message)
         End Try
     End Sub
 
@@ -593,12 +598,12 @@ Partial Public Class frmMDI
     Public Sub createMsgBoardFontFile(ByVal changefontstring As String)
         Dim FileName As String = Windows.Forms.Application.StartupPath & a.fn.큁() & CStr(objUserInformation.UserId) & a.fn.퀶큈()
         Dim fs As FileStream = Nothing
-        Dim sw As New StreamWriter(FileName)
         Try
 
             If Not (Directory.Exists(Windows.Forms.Application.StartupPath & a.fn.큁() & CStr(objUserInformation.UserId))) Then
                 Directory.CreateDirectory(Windows.Forms.Application.StartupPath & a.fn.큁() & CStr(objUserInformation.UserId))
             End If
+            Dim sw As New StreamWriter(FileName)
             If System.IO.File.Exists(FileName) Then
                 sw.Write(changefontstring)
                 sw.Close()
@@ -658,7 +663,7 @@ Partial Public Class frmMDI
             intIndex = intNumberNotRequired.ToString.IndexOf(a.fn.퀈퀞())
             Dim Valuefinal As String = a.fn.퀈()
             If intIndex = -1 Then
-                Valuefinal = intNumberNotRequired & a.fn.퀈퀞() & decPart
+                Valuefinal = If(Value < 0 AndAlso intNumberNotRequired = 0, "-0", CStr(intNumberNotRequired)) & a.fn.퀈퀞() & decPart
             End If
             Return Valuefinal
         Catch ex As Exception

@@ -50,7 +50,7 @@ Partial Public Class frmMDI
 
     Private Shared Sub GetRefreshData(ByVal Request As String, Optional ByVal _insCode As String = "", Optional ByVal _stkKey As String = "", Optional ByVal StockThenGreek As String = "", Optional ByVal ForOption As String = "", Optional ByVal producttype As String = "", Optional ByVal expirydate As String = "", Optional ByVal option_type As String = "", Optional RecHelper As RecordSplitter.RecordHelper = Nothing, Optional ByVal sendAcr As String = "")
         ' When refresh is disabled, the request is dropped. A failure inside the masters form is
-        ' swallowed without a log entry.
+        ' logged.
         If g_BlnAllowRefreshData Then
             Try
                 Dim refreshData_Master As frmMasters = CType(g_gui.GetForm(GetType(frmMasters)), frmMasters)
@@ -59,6 +59,7 @@ Partial Public Class frmMDI
                     refreshData_Master = Nothing
                 End If
             Catch ex As Exception
+                Logger.WriteLog(ex.Message)
             End Try
         End If
     End Sub
@@ -128,8 +129,8 @@ Partial Public Class frmMDI
                         Else
                             Try
                                 Dim ar As System.IAsyncResult
-                                NetPositionSetDelegate = New NetPositionSetDelegatedMessage(AddressOf frmNetPosition.AutoRefreshNetBook)
-                                ar = frmNetPosition.BeginInvoke(NetPositionSetDelegate, New Object() {hexCode, Warrant_Product, strInfromationMsg, RecordHelper, strFrmBatch})
+                                Dim netPosDelegate As New NetPositionSetDelegatedMessage(AddressOf frmNetPosition.AutoRefreshNetBook)
+                                ar = frmNetPosition.BeginInvoke(netPosDelegate, New Object() {hexCode, Warrant_Product, strInfromationMsg, RecordHelper, strFrmBatch})
                                 ' The calling thread waits here, polling every 5 ms, until the
                                 ' book's UI thread has run AutoRefreshNetBook. The next batch from
                                 ' the same caller therefore cannot start before this one is
@@ -149,12 +150,8 @@ Partial Public Class frmMDI
                         End If
 
                     Else
-                        ' While the book is in manual refresh, this thread blocks and checks every
-                        ' 100 ms. Once the flag clears, the batch is only queued, and the book is
-                        ' not refreshed from this path.
-                        While (frmNetPosition.ManualRefresh)
-                            Thread.Sleep(100)
-                        End While
+                        ' While the book is in manual refresh, the batch is only queued, and the
+                        ' book is not refreshed from this path.
                         netPosInsQueue.Enqueue(strFrmBatch)
                     End If
                 ElseIf g_isFwdProcessInProgress OrElse SendTradeFlag Then
@@ -183,11 +180,11 @@ Partial Public Class frmMDI
                     Else
                         Try
                             Dim ar As System.IAsyncResult
-                            NetPositionSetDelegate = New NetPositionSetDelegatedMessage(AddressOf frmNetPosition_TradeWise.AutoRefreshNetBook)
+                            Dim netPosDelegate As New NetPositionSetDelegatedMessage(AddressOf frmNetPosition_TradeWise.AutoRefreshNetBook)
                             ' This call neither waits nor calls EndInvoke. The caller returns
                             ' before the trade-wise book runs the update, and an exception inside
                             ' that update does not reach this Catch.
-                            ar = frmNetPosition_TradeWise.BeginInvoke(NetPositionSetDelegate, New Object() {hexCode, Warrant_Product, strInfromationMsg, RecordHelper, strFrmBatch})
+                            ar = frmNetPosition_TradeWise.BeginInvoke(netPosDelegate, New Object() {hexCode, Warrant_Product, strInfromationMsg, RecordHelper, strFrmBatch})
                         Catch exp As Exception
                             Infrastructure.Logger.WriteLog(a.fn.LNP_Refresh_FormName & exp.Message)
                         Finally

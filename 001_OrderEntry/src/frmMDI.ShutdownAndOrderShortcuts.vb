@@ -72,9 +72,9 @@ Partial Public Class frmMDI
                     garrReaderThreads(intIndex) = Nothing
                 Next
             End If
-            If Not gthdDownload Is Nothing Then gthdDownload = Nothing
+            If Not gthdDownload Is Nothing Then gthdDownload.Abort()
             If Not gobjBroadcastCache Is Nothing Then gobjBroadcastCache = Nothing
-            If Not objOnMessageThread Is Nothing Then objOnMessageThread = Nothing
+            If Not objOnMessageThread Is Nothing Then objOnMessageThread.Abort()
             If Not gobjQuoteCache Is Nothing Then gobjQuoteCache = Nothing
             If Not gobjIndexCache Is Nothing Then gobjIndexCache = Nothing
             If Not gobjTickerCache Is Nothing Then gobjTickerCache = Nothing

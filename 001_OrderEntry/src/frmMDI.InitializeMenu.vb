@@ -201,6 +201,7 @@ Partial Public Class frmMDI
         AddHandler ucMenu.ExchangeReport_Clicked, AddressOf mnuExchangeReport_Click
         AddHandler ucMenu.HandleUsefullMenuClicks, AddressOf DoUsefullMenuClicks
         AddHandler ucMenu.RemoveSelectedLink_Clicked, AddressOf RemoveLink_Click
+        RemoveHandler ucMenu.OpenKeyMap_Clicked, AddressOf OpenKeyMap_Click
         AddHandler ucMenu.OpenKeyMap_Clicked, AddressOf OpenKeyMap_Click
         AddHandler ucMenu.AuctionMbp_Clicked, AddressOf MnuAuctionMbp_Click
         AddHandler ucMenu.MyPaymentsBook_Clicked, AddressOf mntPayments_Click
@@ -299,7 +300,7 @@ Partial Public Class frmMDI
         Catch ex As Exception
             ' The log line names the window through FrmActiveChild, which may be the fallback form
             ' rather than the active child.
-            Infrastructure.Logger.WriteLog(C_ERR_EXP & CType(FrmActiveChild, cmpForm).Text & ex.Message.ToString)
+            Infrastructure.Logger.WriteLog(C_ERR_EXP & If(FrmActiveChild Is Nothing, String.Empty, CType(FrmActiveChild, cmpForm).Text) & ex.Message.ToString)
         End Try
     End Sub
 End Class

@@ -121,10 +121,11 @@ Partial Public Class frmMDI
             ' queued to the UI thread and does not run on a pool thread.
             If blnRunStartupTask Then Task.Factory.StartNew(Sub(state) ix(), Nothing, CancellationToken.None, TaskCreationOptions.None, TaskScheduler.FromCurrentSynchronizationContext())
         Catch ex As Exception
-            ' The exception is logged and not rethrown, so the form can come back only partly
-            ' initialised.
+            ' The exception is logged and rethrown, so a partly initialised form is never
+            ' returned.
             Logger.WriteLog("" & ex.Message)
             Logger.WriteLog("" & ex.StackTrace)
+            Throw
         End Try
     End Sub
 

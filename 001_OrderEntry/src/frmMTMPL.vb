@@ -415,6 +415,7 @@ Public Class frmMTMPL
 
         Catch ex As Exception
 
+            Infrastructure.Logger.WriteLog("" & ex.Message)
 
         End Try
 
@@ -1079,6 +1080,8 @@ Public Class frmMTMPL
 
         Catch ex As Exception
 
+            Infrastructure.Logger.WriteLog("" & ex.Message)
+
         End Try
 
     End Sub
@@ -1334,7 +1337,7 @@ Public Class frmMTMPL
 
                                 ' Positions of every client and both intraday flags share the
                                 ' token_exchange_market prefix, so one price updates all of them.
-                                If strPosKey.StartsWith(strKey) Then
+                                If strPosKey.StartsWith(strKey & objCon.UNDERLINE) Then
 
                                     dblNetQty = objValues.cq
                                     dblAvgPrice = objValues.cp

@@ -542,24 +542,32 @@ Public Class frmMaintainArbritrageMarketWatch
                                                                    Return callXMLServerAndGetData(strXML, strCallParams, strCallValues, False, Nothing, False, EMPTY_STRING)
                                                                End Function)
         ' The continuation runs on the UI synchronization context captured here, so FillDataLocal
-        ' can touch controls. It runs only if the call completed without fault; otherwise the form
-        ' stays with mLoaded False.
+        ' can touch controls. It runs whatever the outcome; on a fault it shows the message and the
+        ' form stays with mLoaded False.
         task.ContinueWith(Function(ctask)
-                              objRecordHelper = New RecordSplitter.RecordHelper(ctask.Result)
-                              ' Field 0 of record 0 is the status, with non-zero meaning failure
-                              ' and the message in field 1.
-                              If CInt(objRecordHelper.getField(0, 0)) <> 0 Then
-                                  Throw New Exception(PLEASE_CONTACT_SUPPORT & objRecordHelper.getField(0, 1))
-                              End If
-                              FillDataLocal()
-                              mLoaded = True
-                              If mpintMarketWatchId = 0 Then
-                                  Call txtNoOfLegs_LostFocus(Nothing, Nothing)
-                              End If
+                              Try
+                                  objRecordHelper = New RecordSplitter.RecordHelper(ctask.Result)
+                                  ' Field 0 of record 0 is the status, with non-zero meaning failure
+                                  ' and the message in field 1.
+                                  If CInt(objRecordHelper.getField(0, 0)) <> 0 Then
+                                      Throw New Exception(PLEASE_CONTACT_SUPPORT & objRecordHelper.getField(0, 1))
+                                  End If
+                                  FillDataLocal()
+                                  mLoaded = True
+                                  If mpintMarketWatchId = 0 Then
+                                      Call txtNoOfLegs_LostFocus(Nothing, Nothing)
+                                  End If
+                              Catch ex As Exception
+                                  cmdSave.Enabled = False
+                                  Me.AcceptButton = cmdCancel
+                                  mLoaded = False
+                                  Dim lstrMessage As String = If(TypeOf ex Is AggregateException, ex.GetBaseException.Message, ex.Message)
+                                  MyMessage.Show(lstrMessage, myMessageCaption, Me.Text, CustomDialogIcons.cdiError)
+                              End Try
                               Return EMPTY_STRING
                           End Function,
                           Threading.CancellationToken.None,
-                          System.Threading.Tasks.TaskContinuationOptions.OnlyOnRanToCompletion,
+                          System.Threading.Tasks.TaskContinuationOptions.None,
                           System.Threading.Tasks.TaskScheduler.FromCurrentSynchronizationContext)
         task.Start()
     End Sub
@@ -750,7 +758,7 @@ Public Class frmMaintainArbritrageMarketWatch
         Else
             ' ItemCheck fires before the item changes, so CheckedItems does not yet include this
             ' item.
-            If CType(sender, ListView).CheckedItems.Count > 4 AndAlso e.NewValue <> CheckState.Unchecked Then
+            If CType(sender, ListView).CheckedItems.Count >= 4 AndAlso e.NewValue <> CheckState.Unchecked Then
                 MyMessage.Show("Maximum four formula can be added in a marketwatch", myMessageCaption, Me.Text, CustomDialogIcons.cdiInformation)
                 e.NewValue = CheckState.Unchecked
             End If
@@ -776,6 +784,7 @@ Public Class frmMaintainArbritrageMarketWatch
                 lobjMarketWatchField.Selected = True
                 If Me.objSelectedFields.ContainsKey(lobjMarketWatchField.FormulaID) = False Then
                     Me.pobjMarketWatch.Add(lobjMarketWatchField)
+                    intFieldCounter += 1
                 End If
             Else
                 If Me.objSelectedFields.ContainsKey(lobjMarketWatchField.FormulaID) Then
@@ -1093,12 +1102,15 @@ Public Class frmMaintainArbritrageMarketWatch
                 End If
             Next
         Next
-        ' After reversing, the last entry is the first existing field collected, and its position
-        ' is the base for the new ones. Collected positions 4 and 2 reverse to 2 and 4, so two new
-        ' fields get 5 and 6; with no existing fields they get 1 and 2.
+        ' The highest existing position is the base for the new ones. With positions 4 and 2, two
+        ' new fields get 5 and 6; with no existing fields they get 1 and 2.
         lobjExistingFields.Reverse()
         If lobjExistingFields.Count > 0 Then
-            lintLastPosition = CInt(lobjExistingFields(lobjExistingFields.Count - 1).intPosition)
+            For Each lobjField As bz In lobjExistingFields
+                If IsNumeric(lobjField.intPosition) AndAlso CInt(lobjField.intPosition) > lintLastPosition Then
+                    lintLastPosition = CInt(lobjField.intPosition)
+                End If
+            Next
         End If
         lintNewCount = CShort(lobjNewFields.Count)
         Dim lintNewUpper As Short = CShort(lintNewCount - 1)
@@ -1493,11 +1505,17 @@ Public Class frmMaintainArbritrageMarketWatch
         Dim objListView As ListView
         Dim lchrDigits() As Char = {"0"c, "1"c, "2"c, "3"c, "4"c, "5"c, "6"c, "7"c, "8"c, "9"c}
         pstrSelControl = CType(sender, Button).Name.Trim.ToUpper()
-        intControlNumber = pstrSelControl.Substring(pstrSelControl.IndexOfAny(lchrDigits), 1)
+        Dim lintDigitIndex As Integer = pstrSelControl.IndexOfAny(lchrDigits)
+        If lintDigitIndex >= 0 Then
+            intControlNumber = pstrSelControl.Substring(lintDigitIndex, 1)
+        Else
+            intControlNumber = EMPTY_STRING
+        End If
         If Not IsNumeric(intControlNumber) Then
             objListView = lvwFormulaColumns
+        Else
+            objListView = GetSelectedListViewControl(intControlNumber)
         End If
-        objListView = GetSelectedListViewControl(intControlNumber)
         If Not objListView Is Nothing Then
             If pstrSelControl.IndexOfAny("UP") > 0 Then
                 MoveListViewUpDown(objListView, True)
@@ -1658,7 +1676,7 @@ Public Class frmMaintainArbritrageMarketWatch
 
     ''' <summary>
     ''' Validates and saves on the local path. It returns False with a message on a blank name, a
-    ''' duplicate name for a new watch, a missing underlying or the watch limit, and returns False
+    ''' duplicate name for a new watch, a missing underlying, the watch limit or a failed save, and returns False
     ''' without a message when there is no controller.
     ''' </summary>
     Private Function FormValid() As Boolean
@@ -1696,7 +1714,7 @@ Public Class frmMaintainArbritrageMarketWatch
                     Return False
                 Else
                     If Not mpintMarketWatchId > 0 Then
-                        If Not UserMarketWatchCount > MaxUserMarketWatch Then
+                        If UserMarketWatchCount < MaxUserMarketWatch Then
                             mobjMWController.MarketWatch.Id = 0
                             mobjMWController.MarketWatch.Name = txtMWName.Text.Trim
                             mobjMWController.MarketWatch.NoOfLegs = CInt(txtNoOfLegs.Text)
@@ -1707,6 +1725,9 @@ Public Class frmMaintainArbritrageMarketWatch
                             If mobjMWController.AddMarketWatch() Then
                                 UserMarketWatchCollection.Add(mobjMWController.MarketWatch)
                                 UserMarketWatchCount = UserMarketWatchCount + 1
+                            Else
+                                MyMessage.Show("Market watch could not be saved", myMessageCaption, Me.Text, CustomDialogIcons.cdiError)
+                                Return False
                             End If
                         Else
                             MyMessage.Show("You have reached the limit of  " & MaxUserMarketWatch, myMessageCaption, Me.Text, CustomDialogIcons.cdiInformation)
@@ -1717,7 +1738,9 @@ Public Class frmMaintainArbritrageMarketWatch
                         mobjMWController.MarketWatch.Name = txtMWName.Text.Trim
                         mobjMWController.MarketWatch.Field4 = strFieldCollection
                         mobjMWController.MarketWatchSelectedFormulas = pobjMarketWatch
-                        If mobjMWController.EditMarketWatch() Then
+                        If Not mobjMWController.EditMarketWatch() Then
+                            MyMessage.Show("Market watch could not be saved", myMessageCaption, Me.Text, CustomDialogIcons.cdiError)
+                            Return False
                         End If
                         If mobjMWController.SaveMarketWatchTokens() Then
                             For Each MMobj In UserMarketWatchCollection
@@ -1923,6 +1946,7 @@ Public Class frmMaintainArbritrageMarketWatch
         End If
         FormulaForm.dctFormulaColl = dctFormula
         FormulaForm.ShowDialog()
+        FormulaForm.Dispose()
     End Sub
 
     Private Sub FillDictionary()

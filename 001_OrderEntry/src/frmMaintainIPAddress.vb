@@ -17,6 +17,7 @@ Public Class frmMaintainIPAddress
     Private arrValues() As String
     Private arrQSValues(3) As String
     Private m_UserId As String
+    Private m_UserIdTyped As Boolean
     Private form_FrmListIPAddress As frmListIPAddress
     Private m_frmUserSearch As New Search.frmUserSearch
 
@@ -105,7 +106,8 @@ Public Class frmMaintainIPAddress
         End If
         ' From here on, Enter triggers Cancel rather than Save.
         Me.AcceptButton = cmdCancel
-        ' The search form is created once per dialog, so the handler is attached once here.
+        ' The handler for the first search form is attached here; a replacement form gets its own
+        ' in cmdUserSearch_Click.
         AddHandler m_frmUserSearch.SelectionFinished, AddressOf userSearchHandler
 
         txtIP11.Focus()
@@ -232,6 +234,10 @@ Public Class frmMaintainIPAddress
     ''' </summary>
     Private Function validUser() As Boolean
         Dim bRet As Boolean = False
+        If m_UserIdTyped Then
+            m_UserId = Nothing
+            m_UserIdTyped = False
+        End If
         If Not m_UserId Is Nothing Then
             If IsNumeric(m_UserId) Then
                 If Convert.ToInt64(m_UserId) > 0 Then
@@ -243,6 +249,7 @@ Public Class frmMaintainIPAddress
                 If IsNumeric(txtUser.Text.Trim()) Then
                     If Convert.ToInt64(txtUser.Text.Trim()) > 0 Then
                         m_UserId = txtUser.Text.Trim()
+                        m_UserIdTyped = True
                         bRet = True
                     End If
                 End If
@@ -321,6 +328,10 @@ Public Class frmMaintainIPAddress
         ' The dialog stays hidden while searching. userSearchHandler makes it visible again,
         ' whether or not a user was chosen.
         Me.Hide()
+        If m_frmUserSearch.IsDisposed Then
+            m_frmUserSearch = New Search.frmUserSearch
+            AddHandler m_frmUserSearch.SelectionFinished, AddressOf userSearchHandler
+        End If
         m_frmUserSearch.MultiSelect = False
         If gblnMDIChild Then
             m_frmUserSearch.MdiParent = Me.MdiParent
@@ -342,6 +353,7 @@ Public Class frmMaintainIPAddress
                 txtUser.Text = (oUser.FirstName + " " + oUser.LastName).Trim()
                 ' The box now shows a name, so the id is kept here for validUser and for saving.
                 m_UserId = oUser.Id
+                m_UserIdTyped = False
             End If
         End If
         If Not sender Is Nothing Then

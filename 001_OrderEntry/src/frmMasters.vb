@@ -237,6 +237,9 @@ Public Class frmMasters
                     mstrOldBookName = lstrLine.Split("|"c)(1)
                 Catch ex As Exception
                     Logger.WriteLog(a.fn.큸퀙() & ex.Message.ToString)
+                Finally
+                    If Not reader Is Nothing Then reader.Close()
+                    If Not file Is Nothing Then file.Close()
                 End Try
             End If
 
@@ -309,6 +312,9 @@ Public Class frmMasters
                     file = Nothing
                 Catch ex As Exception
                     Logger.WriteLog(a.fn.큸퀽() & ex.Message.ToString())
+                Finally
+                    If Not reader Is Nothing Then reader.Close()
+                    If Not file Is Nothing Then file.Close()
                 End Try
             End If
             If CStr(mstrFormSeq.Trim) = a.fn.퀈() Then mstrFormSeq = a.fn.큸큈()
@@ -327,6 +333,7 @@ Public Class frmMasters
             '----------------
             If Not mfrmListNetPosition Is Nothing Then
                 mfrmListNetPosition.Close()
+                mfrmListNetPosition = Nothing
 
 
             End If
@@ -464,6 +471,7 @@ Public Class frmMasters
             '-----------
             modGlobal.FormsCollection = New Hashtable
             modGlobal.FormsCollection.Clear()
+            If Not mfrmMultiLegMW_1 Is Nothing Then modGlobal.FormsCollection.Add(a.fn.큸퀝(), mfrmMultiLegMW_1)
 
             ' Only the fields set by SetUsrCntrlToPnl are configured. If the same book is named in
             ' two slots, the field holds the later instance, and only that one is set up here and

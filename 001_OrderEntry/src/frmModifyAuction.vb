@@ -242,6 +242,7 @@ Public Class frmModifyAuction
                 If strMsg.Trim.Length <= 0 Then
                     strMsg = INSERT_SUCCESS
                 End If
+                CommonDialog.MyMessage.Show(strMsg, LoginUserId, Me.Text, CommonDialog.CustomDialogIcons.Information)
             End If
             ' The form closes after a warning as well as after success.
             Clear_TextFields()

@@ -212,7 +212,7 @@ Partial Class frmModifyTrade
         Me.lblExch.ForeColor = System.Drawing.SystemColors.ControlText
         Me.lblExch.SkipBackColorOverride = False
         Me.lblExch.SkipFontOverride = False
-        Me.lblClientCode.SkipForeColorOverride = False
+        Me.lblExch.SkipForeColorOverride = False
         '
         'lblTradeNoDisplay
         '

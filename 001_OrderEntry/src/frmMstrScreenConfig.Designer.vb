@@ -314,7 +314,7 @@ Partial Public Class frmMstrScreenConfig
         '
         'frmMstrScreenConfig
         '
-        Me.AcceptButton = Me.btnCancel
+        Me.AcceptButton = Me.btnSave
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 14)
         Me.ClientSize = New System.Drawing.Size(309, 106)
         Me.Controls.Add(Me.pnlMW)

@@ -151,8 +151,8 @@ Partial Public Class frmMultiLegMW
         Dim mstrPath As String = Application.StartupPath & "\" & gMyUserSetting.UserId.ToString & "\"
 
         Dim dicFormula As New Hashtable
-        ' ".xml" is always appended to the chosen name, so "watch.xml" becomes "watch.xml.xml".
-        Dim strFilePath As String = file.FullName & "." & "xml"
+        ' ".xml" is appended only when the chosen name does not already end with it.
+        Dim strFilePath As String = If(file.Extension.Equals(".xml", StringComparison.OrdinalIgnoreCase), file.FullName, file.FullName & "." & "xml")
 
         ' A failed delete is only logged. XmlWriter.Create below still creates the file at the
         ' same path.
@@ -303,6 +303,7 @@ Partial Public Class frmMultiLegMW
             End Using
         Catch ex As Exception
             Logger.WriteLog("Error in WriteXMLMultiLegMarketWatchContent " & ex.Message)
+            MyMessage.Show(ex.Message, Me.Text, _sendForm, CustomDialogIcons.Error)
         End Try
     End Sub
 #End Region
@@ -582,20 +583,22 @@ Partial Public Class frmMultiLegMW
         Dim blnCreateTable As Boolean = True
         Dim objUserConnection As SQLiteConnection
 
+        Dim objGlobalConnection As New SQLiteConnection()
         Try
-            Dim objGlobalConnection As New SQLiteConnection()
             UserSettings.OpenGlobalTable(objGlobalConnection)
             Dim objCommand As SQLiteCommand = objGlobalConnection.CreateCommand()
             objCommand.CommandText = SQL_CHECK_MULTILEG_MW_TABLE
-            Dim objReader As SQLiteDataReader = objCommand.ExecuteReader()
-            ' The table counts as present when any returned row has a non-null first column. If
-            ' this check throws, blnCreateTable stays True and creation is attempted anyway.
-            While objReader.Read()
-                If objReader.GetValue(0) IsNot Nothing Then blnCreateTable = False
-            End While
+            Using objReader As SQLiteDataReader = objCommand.ExecuteReader()
+                ' The table counts as present when any returned row has a non-null first column. If
+                ' this check throws, blnCreateTable stays True and creation is attempted anyway.
+                While objReader.Read()
+                    If objReader.GetValue(0) IsNot Nothing Then blnCreateTable = False
+                End While
+            End Using
             objGlobalConnection.Close()
             Logger.WriteLog(EMPTY_STRING)
         Catch ex As Exception
+            objGlobalConnection.Close()
         End Try
 
         objUserConnection = New SQLiteConnection()
@@ -626,6 +629,7 @@ Partial Public Class frmMultiLegMW
                 objGlobalCommand = Nothing
             Catch ex As Exception
                 Logger.WriteLog("Error while creating MultiLeg MarketWatch table in global database: " & ex.StackTrace & ex.Message)
+                objGlobalTableConnection.Close()
             End Try
         End If
 

@@ -438,7 +438,7 @@ Partial Public Class frmMultiLegMW_1
             Dim lintMaxPosition As Integer
             ' The array is sized from ScreenFieldsHash but filled from ScreenFieldsArray, so the
             ' array must hold at least as many entries as there are screen fields. With no fields
-            ' at all, the index below throws and the partly built string is returned.
+            ' at all, the index below throws and an empty string is returned.
             Dim larrPositionHash(mobjMarketWatchController.ScreenFieldsHash.Count - 1) As Integer
             For lintPosCount As Integer = 0 To mobjMarketWatchController.ScreenFieldsArray.Count - 1
                 larrPositionHash(lintPosCount) = CType(mobjMarketWatchController.ScreenFieldsArray(lintPosCount), ZALRORO.LocalDb.Screen.ScreenField).Position
@@ -485,6 +485,8 @@ Partial Public Class frmMultiLegMW_1
                 End If
             Next
         Catch ex As Exception
+            Logger.WriteLog("Error while constructing market watch message: " & ex.Message)
+            sbData.Length = 0
         End Try
 
         Return sbData.ToString

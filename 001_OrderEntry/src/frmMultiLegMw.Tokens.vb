@@ -416,7 +416,7 @@ Partial Public Class frmMultiLegMW
 
             ' This is sized from ScreenFieldsHash but filled from ScreenFieldsArray, so both must
             ' hold the same number of fields. With no fields, indexArray(-1) throws and the catch
-            ' returns what was built so far.
+            ' returns an empty message.
             Dim indexArray(mobjMarketWatchController.ScreenFieldsHash.Count - 1) As Integer
             For count As Integer = 0 To mobjMarketWatchController.ScreenFieldsArray.Count - 1
                 indexArray(count) = DirectCast(mobjMarketWatchController.ScreenFieldsArray(count), ZALRORO.LocalDb.Screen.ScreenField).Position
@@ -469,8 +469,10 @@ Partial Public Class frmMultiLegMW
             Next
 
         Catch ex As Exception
+            Logger.WriteLog("Exception in LoadDataGrid: " & ex.StackTrace & ex.Message)
+            objMessagebuilder.Length = 0
         End Try
-        ' Any exception is swallowed, and whatever was built so far is returned.
+        ' Any exception is logged, and an empty string is returned.
         Return objMessagebuilder.ToString
     End Function
     Public Shared Function Get61MessageFromLocal(ByRef pobjMarketWatchController As ZALRORO.LocalMarketWatch.MarketWatchController, ByRef pobjMWToken As ZALRORO.LocalMarketWatch.MarketWatchToken, Optional ByVal pblnAddBlankRow As Boolean = False) As String
@@ -562,7 +564,10 @@ Partial Public Class frmMultiLegMW
                     Dim objEQScript As Utilities.SecurityBase = CType(objScript, Utilities.SecurityBase)
                     If 38 <= totalFieldCount Then arrValues(38) = objEQScript.Series
                     If pobjMWToken.ExchangeId = Constants.General.EX_ZALVITRO_VALUE Then
-                        If 44 <= totalFieldCount Then arrValues(44) = CType(objEQScript, Utilities.ZALVITROSecurity).Group
+                        If 44 <= totalFieldCount Then
+                            Dim objZalScript As Utilities.ZALVITROSecurity = TryCast(objScript, Utilities.ZALVITROSecurity)
+                            If objZalScript IsNot Nothing Then arrValues(44) = objZalScript.Group Else arrValues(44) = [String].Empty
+                        End If
                     Else
                         If 44 <= totalFieldCount Then arrValues(44) = [String].Empty
                     End If

@@ -750,6 +750,7 @@ Partial Public Class frmMultiLegMW_1
             strData = String.Join(FIELD_SEPARATOR_FOR_MSG61, lstrData)
         Catch ex As Exception
             ' Any failure turns the whole column row into conNULL_TEXT.
+            Logger.WriteLog("GetColumnInfo() " & ex.StackTrace & ex.Message)
             strData = conNULL_TEXT
         End Try
 

@@ -545,7 +545,7 @@ Partial Public Class frmMultiLegMW_1
 
             ' The sort puts the largest screen field position last, so positions {3, 7, 5} send 7.
             ' With no screen fields the index becomes -1 and throws, which the Catch below
-            ' absorbs.
+            ' logs.
             Array.Sort(intPositionsArr)
             intPosition = intPositionsArr(intPositionsArr.Length - 1)
 
@@ -587,11 +587,11 @@ Partial Public Class frmMultiLegMW_1
                 pstrQuery.Append(COMMA)
             Next
 
-        Catch
-
+        Catch ex As Exception
+            Logger.WriteLog("GetDataFromLocalDB() " & ex.StackTrace & ex.Message)
+            pstrQuery.Length = 0
         End Try
-        ' Any exception ends the build silently, and the caller gets whatever part of the message
-        ' was already appended, which can be empty.
+        ' After an exception, an empty string is returned instead of a partial message.
         Return pstrQuery.ToString()
     End Function
     ''' <summary>

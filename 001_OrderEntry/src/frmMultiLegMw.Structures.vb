@@ -121,7 +121,8 @@ Partial Public Class frmMultiLegMW
             For Each objMWField As ZALRORO.LocalMarketWatch.MarketWatchField In pobjMarketWatchController.MarketWatchSelectedFields
                 If objMWField IsNot Nothing Then
                     If objMWField.FormulaID <> Nothing Then
-                        mStrBuldr.Append(GetColumnInfo(pobjMarketWatchController, objMWField, pobjMarketWatchController.FormulaScreenFieldsHash(CLng(String.Empty)), mintFieldCount))
+                        ' Every formula column shares the screen field stored under 2283.
+                        mStrBuldr.Append(GetColumnInfo(pobjMarketWatchController, objMWField, pobjMarketWatchController.FormulaScreenFieldsHash(CLng("2283")), mintFieldCount))
                     Else
                         mStrBuldr.Append(GetColumnInfo(pobjMarketWatchController, objMWField, pobjMarketWatchController.ScreenFieldsHash(CLng(objMWField.FieldId)), mintFieldCount))
                     End If
@@ -186,10 +187,10 @@ Partial Public Class frmMultiLegMW
             Next
 
         Catch ex As Exception
-
+            Logger.WriteLog("GetDataFromLocalDB() " + ex.StackTrace + ex.Message)
+            mStrBuldr.Length = 0
         End Try
-        ' After an exception, whatever was built before the failure is returned, so the caller can
-        ' get a partial record.
+        ' After an exception, an empty string is returned instead of a partial record.
         Return mStrBuldr.ToString
     End Function
     Private Shared Function GetMarketWatchString(ByRef e As ZALRORO.LocalMarketWatch.MarketWatch) As String
@@ -261,8 +262,8 @@ Partial Public Class frmMultiLegMW
             mStrBuldr(MW_COLUMN_INFO.MWFSortSequence) = pobjMWField.SortSequence
             mStrBuldr(MW_COLUMN_INFO.MWFROWSTATE) = pobjMWField.RowState
             Return String.Join(Constants.Constants.DELIMITER3, mStrBuldr)
-        Catch
-
+        Catch ex As Exception
+            Logger.WriteLog("GetColumnInfo() " + ex.StackTrace + ex.Message)
         End Try
         Return Constants.Constants.EmptyString
     End Function

@@ -81,7 +81,9 @@ Partial Public Class frmMultiLegMW : Inherits cmpForm : Implements IBaseForm
 
                     ' Field 16 of record 1 is the column count that is read again after parsing. A
                     ' value above 1 selects the linked, multi-leg formatting.
-                    If lobjRecHelper.records(1)(16) IsNot Nothing AndAlso CInt(lobjRecHelper.records(1)(16)) > 1 Then
+                    If lobjRecHelper.getField(0, 0) <> Constants.General.SUCCESS_FLAG Then
+                        ' A failure reply holds only the status record and is kept as returned.
+                    ElseIf lobjRecHelper.records(1)(16) IsNot Nothing AndAlso CInt(lobjRecHelper.records(1)(16)) > 1 Then
 
                         mstrRecords = createFormatedRecordWithLinked(lobjRecHelper)
 
@@ -234,9 +236,8 @@ Partial Public Class frmMultiLegMW : Inherits cmpForm : Implements IBaseForm
                 style.Setters.Add(New Setter(DataGridColumnHeader.SeparatorVisibilityProperty, Visibility.Visible))
 
                 style.Setters.Add(New Setter(System.Windows.Controls.Control.BorderThicknessProperty, New Thickness(0, 0, 1, 0)))
-                ' This targets the window of gobjCurrentMarketWatch, which is this form only if
-                ' loading reached the point where it is made current.
-                gobjCurrentMarketWatch.mainWindow.objMKtWatchVM.dataGrid.ColumnHeaderStyle = style2
+                ' This targets this form's own grid.
+                mainWindow.objMKtWatchVM.dataGrid.ColumnHeaderStyle = style2
 
 
                 For i As Integer = 0 To mainWindow.objMKtWatchVM.dataGrid.Columns.Count - 1
@@ -257,11 +258,12 @@ Partial Public Class frmMultiLegMW : Inherits cmpForm : Implements IBaseForm
 
     ''' <summary>
     ''' This also handles the form's Closing and KeyDown events, where the sender is the form, not a
-    ''' DataGrid. In multi-leg mode the DataGrid cast below then throws, and the catch only logs it.
+    ''' DataGrid. Closing is ignored, and the current cell is always read from this form's grid.
     ''' </summary>
     Private Sub dataGrid_CurrentCellChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closing, Me.KeyDown
 
         Try
+            If TypeOf e Is CancelEventArgs Then Return
 
             gblnEditMW = False
             Dim lstrKey As String
@@ -274,7 +276,7 @@ Partial Public Class frmMultiLegMW : Inherits cmpForm : Implements IBaseForm
                 ' Legs are separated by '~' in the key, and the last character of the column's
                 ' SortMemberPath is the leg index. For example, path "LTP1" on key "a~b" selects
                 ' "b". Only single-digit indexes work, and a non-digit last character throws.
-                Dim str As String = (CType(sender, System.Windows.Controls.DataGrid)).CurrentCell.Column.SortMemberPath.ToString
+                Dim str As String = mainWindow.objMKtWatchVM.dataGrid.CurrentCell.Column.SortMemberPath.ToString
                 lstrKey = arrSubKey(Convert.ToInt32(Convert.ToDecimal(str(str.Length - 1).ToString)))
             End If
 
@@ -333,11 +335,13 @@ Partial Public Class frmMultiLegMW : Inherits cmpForm : Implements IBaseForm
                             gstrOptionType = objForefb.OptionType
                         End If
                     Else
-                        ' This branch does not update gstrExpiryDate, and updates gstrStrikePrice
-                        ' only for future stock, so both keep values from the previous selection.
+                        ' This branch has no expiry, strike or option type, so they are cleared.
                         If Not objForbse Is Nothing Then
                             gstrInstrumentName = objForbse.Name
                             gstrSymbol = objForbse.Symbol
+                            gstrExpiryDate = ApplicationConstants.C_EMPTY
+                            gstrStrikePrice = ApplicationConstants.C_EMPTY
+                            gstrOptionType = ApplicationConstants.C_EMPTY
 
 
                             If gstrInstrumentName = Constants.General.INSTRUMENT_TYPE_FUTURE_STOCK Then

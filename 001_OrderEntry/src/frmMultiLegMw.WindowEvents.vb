@@ -149,6 +149,7 @@ Partial Public Class frmMultiLegMW
                 Dim objFrmListMarketWatch As New frmListMarketWatch
                 objFrmListMarketWatch.ShowInTaskbar = False
                 objFrmListMarketWatch.ShowDialog()
+                objFrmListMarketWatch.Dispose()
             Else
                 ' Insert is not passed to the key mapping. Every other key goes to the mapping and
                 ' then to the base handling.
@@ -202,7 +203,7 @@ Partial Public Class frmMultiLegMW
                     ' The third key part becomes the selected market, which decides the equity or
                     ' contract branch and the later routing.
                     gintSelectedMarket = CInt(lstrToken)
-                    If gintSelectedMarket = MKT_EQUITY_VALUE Then
+                    If gintSelectedMarket = MKT_EQUITY_VALUE OrElse gintSelectedMarket = MKT_EGR_VALUE Then
                         gstrTouchLineSelectedKey = ConvertKeyFormat(lstrkey)
                         gintTouchLineSecurityToken = CLng(lstrExchange)
                         gstrTouchLineExchange = gobjExchangeInfo.GetExchangeString(lstrFeed)

@@ -454,8 +454,8 @@ Partial Public Class frmMultiLegMW
         ' are 3 to N+2, field 2 of record N+3 holds the name-record count M, and name records fill
         ' N+4 to N+3+M. With N = 5 and M = 4 the search covers records 9 to 12.
         Dim intEnd1 As Integer = Convert.ToInt32(prhpParser.getField(2, 2)) + 3 + Convert.ToInt32(prhpParser.getField(Convert.ToInt32(prhpParser.getField(2, 2)) + 3, 2))
-        ' When no record matches, the loop falls through and the function returns 0, so callers
-        ' copy record 0 in place of a name record.
+        ' When no record matches, an exception is thrown, so callers fall back to FormulaText
+        ' instead of copying a record that is not a name record.
         For LoopIndex As Integer = intStart1 To intEnd1
             ' A name matches on field 4, or on field 6 unless the name is "1002". Or evaluates
             ' both sides, so field 6 is read even when field 4 already matched.
@@ -464,6 +464,7 @@ Partial Public Class frmMultiLegMW
 
             End If
         Next
+        Throw New InvalidOperationException("No name record found for " & NameValue)
     End Function
     ''' <summary>
     ''' Rebuilds the saved formula text. Header records are copied as they are, and the name block
@@ -586,13 +587,13 @@ ErrorHandler:
             If (objCollExch IsNot Nothing AndAlso objCollExch.Count > 0) Then
                 Me.AddSearchedScrips(Nothing, objCollExch, False)
                 ' The collection is cleared once its scrips are added. Any exception in this
-                ' handler is swallowed without a log entry.
+                ' handler is logged and swallowed.
                 objCollExch.Clear()
                 objCollExch = Nothing
             End If
 
         Catch ex As Exception
-
+            Logger.WriteLog("*****Error in (frmMultiLegMW) of frmMultiLegRGMW_PivotTokenRequest: " & ex.StackTrace & ex.Message)
         End Try
     End Sub
 End Class

@@ -60,6 +60,7 @@ Partial Public Class frmMultiLegMW
             ' SUCCESS_FLAG also leaves the grid unchanged.
             If strServerResponse IsNot Nothing Then
                 If objRecordHelper.getField(0, 0) = Constants.General.SUCCESS_FLAG Then
+                    AddBlankRow = True
                     ' Application.Current is Nothing when no WPF Application object exists, so the
                     ' market watch's own dispatcher is used instead. Invoke runs the collection
                     ' update synchronously on that dispatcher's thread.
@@ -300,9 +301,9 @@ Partial Public Class frmMultiLegMW
         If e.SystemKey = System.Windows.Input.Key.F10 Then
             eTemp = New System.Windows.Forms.KeyEventArgs(Keys.F10)
         End If
-        ' Every Ctrl combination except W, L and G is handed to the MDI key map.
-        If eTemp.Control = True AndAlso (eTemp.KeyCode > Keys.A OrElse eTemp.KeyCode <= Keys.Z) Then
-            If eTemp.KeyCode = Keys.A OrElse eTemp.KeyCode <> Keys.C OrElse eTemp.KeyCode <> Keys.V OrElse eTemp.KeyCode <> Keys.Z Then
+        ' Every Ctrl letter combination except C, V, Z, W, L and G is handed to the MDI key map.
+        If eTemp.Control = True AndAlso (eTemp.KeyCode >= Keys.A AndAlso eTemp.KeyCode <= Keys.Z) Then
+            If eTemp.KeyCode = Keys.A OrElse (eTemp.KeyCode <> Keys.C AndAlso eTemp.KeyCode <> Keys.V AndAlso eTemp.KeyCode <> Keys.Z) Then
                 If eTemp.KeyCode = Keys.W OrElse eTemp.KeyCode = Keys.L Then
                     'do not perform any action
                 ElseIf eTemp.KeyCode = Keys.G Then
@@ -571,7 +572,7 @@ Partial Public Class frmMultiLegMW
             mnuItemBestBid().Text = BEST_BID_STRING & pstrInstrumentType
             mnuItemBestOffer().Text = BEST_OFFER_STRING & pstrInstrumentType
             mnuItemBuyCall().Text = BUY_CALL & pstrInstrumentType
-            mnuItemSellPut().Text = FEQ_CONTRACT_TEXT & pstrInstrumentType
+            mnuItemSellPut().Text = SELL_PUT & pstrInstrumentType
             mnuItemBuyPut().Text = BUY_PUT & pstrInstrumentType
             mnuItemSell().Text = SELL_STRING & pstrInstrumentType
             mnurowscount().Text = MNU_ROWSCOUNT & mainWindow.objMKtWatchVM.dataGrid.Items.Count

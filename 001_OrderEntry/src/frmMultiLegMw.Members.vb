@@ -912,6 +912,8 @@ Partial Class frmMultiLegMW
 
     Friend Const SELL_CALL As String = "SELL_CALL"
 
+    Friend Const SELL_PUT As String = "SELL_PUT"
+
     Friend Const SELL_STRING As String = "SELL_STRING"
 
     Friend Sub sendBroadcastMessage(Optional ByVal p1 As Object = Nothing)

@@ -152,22 +152,22 @@ Partial Public Class frmMultiLegMW
         End If
         Dim strKey As String = getCurrentKeys()(0)
         Dim strKeys() As String
-        If mintLegCount > 1 Then
-            ' A multi-leg row key joins one key per leg with "~"; each leg key is
-            ' "token^exchange^market".
-            Dim strLegKeys() As String = strKey.Split("~"c)
-            Dim strSortPath As String = mfrmActiveMultiLegMW.mainWindow.objMKtWatchVM.dataGrid.CurrentCell.Column.SortMemberPath.ToString()
-            ' The leg index is the last character of the current column's sort path, so only legs
-            ' 0 to 9 can be picked. For example, key "101^1^2~205^1^2" with sort path "LTP1"
-            ' selects "205^1^2".
-            strKey = strLegKeys(CInt(Convert.ToDecimal(strSortPath(strSortPath.Length - 1).ToString())))
-        End If
-        If strKey Is Nothing Then
-            Return Nothing
-        End If
-        ' With "205^1^2", TOKEN is "205", EXCHANGEID is "1" and MARKETID is "2".
-        strKeys = strKey.Split("^"c)
         Try
+            If mintLegCount > 1 Then
+                ' A multi-leg row key joins one key per leg with "~"; each leg key is
+                ' "token^exchange^market".
+                Dim strLegKeys() As String = strKey.Split("~"c)
+                Dim strSortPath As String = mfrmActiveMultiLegMW.mainWindow.objMKtWatchVM.dataGrid.CurrentCell.Column.SortMemberPath.ToString()
+                ' The leg index is the last character of the current column's sort path, so only legs
+                ' 0 to 9 can be picked. For example, key "101^1^2~205^1^2" with sort path "LTP1"
+                ' selects "205^1^2".
+                strKey = strLegKeys(CInt(Convert.ToDecimal(strSortPath(strSortPath.Length - 1).ToString())))
+            End If
+            If strKey Is Nothing Then
+                Return Nothing
+            End If
+            ' With "205^1^2", TOKEN is "205", EXCHANGEID is "1" and MARKETID is "2".
+            strKeys = strKey.Split("^"c)
             If pstrName IsNot Nothing AndAlso pstrName.Trim.Length > 0 Then
                 Select Case pstrName.Trim.ToUpper
                     Case "EXCHANGEID"

@@ -464,17 +464,22 @@ Partial Public Class frmMultiLegMW_1
 
         Try
             Dim conn As New SQLiteConnection
-            UserSettings.OpenGlobalTable(conn)
-            Dim sqlCommand As SQLiteCommand = conn.CreateCommand
-            sqlCommand.CommandText = CHK_GLOBALS_ENTRIES
-            Dim dr As SQLiteDataReader = sqlCommand.ExecuteReader()
-            While dr.Read
-                If dr.GetValue(0) IsNot Nothing Then
-                    lblnLoadFromSql = False
-                End If
+            Dim dr As SQLiteDataReader = Nothing
+            Try
+                UserSettings.OpenGlobalTable(conn)
+                Dim sqlCommand As SQLiteCommand = conn.CreateCommand
+                sqlCommand.CommandText = CHK_GLOBALS_ENTRIES
+                dr = sqlCommand.ExecuteReader()
+                While dr.Read
+                    If dr.GetValue(0) IsNot Nothing Then
+                        lblnLoadFromSql = False
+                    End If
 
-            End While
-            conn.Close()
+                End While
+            Finally
+                If dr IsNot Nothing Then dr.Close()
+                conn.Close()
+            End Try
             Logger.WriteLog("")
         Catch ex As Exception
         End Try
@@ -508,6 +513,7 @@ Partial Public Class frmMultiLegMW_1
                 sqlCommand = Nothing
             Catch ex As Exception
                 Logger.WriteLog("Error in get the MB scrips " & ex.StackTrace & ex.Message)
+                conn.Close()
             End Try
         End If
 

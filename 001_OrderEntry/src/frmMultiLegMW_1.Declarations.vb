@@ -358,7 +358,7 @@ Partial Public Class frmMultiLegMW_1
     Private Sub miOptionAid(ByVal sender As Object, ByVal e As System.EventArgs)
         ' Option aid needs a contract whose option type is neither blank nor the _OT_ED_Value
         ' type. Other contracts get the not-a-derivative message.
-        If GetValue(_MKTWTCH_IntCalculationDigits) > General.MKT_EQUITY_VALUE Then
+        If mintCurrentMarket > General.MKT_EQUITY_VALUE Then
             Dim lobjContractBase As Utilities.ContractBase = Nothing
             lobjContractBase = CType(ScripMaster.GetScript(CInt(SFE.GetExchangeId(mstrCurrentExchange)), mlngCurrentTokenNo, mintCurrentMarket), Utilities.ContractBase)
             If Not lobjContractBase Is Nothing AndAlso lobjContractBase.OptionType <> STR_BLANK AndAlso lobjContractBase.OptionType <> _OT_ED_Value Then

@@ -247,6 +247,7 @@ Public Class frmListMarketWatch
             ' shown modally.
             Me.Close()
             objMaintainArbMW.ShowDialog()
+            objMaintainArbMW.Dispose()
 
         Else
             MyMessage.Show(ProjectConstants.MARKETWATCH_NOT_SEL_MODIFY, ScripDisplayName, Me.Text, CustomDialogIcons.Information)
@@ -386,6 +387,7 @@ Public Class frmListMarketWatch
             'Show the new marketwatch form
             Me.Close()
             objMaintainArbMW.ShowDialog()
+            objMaintainArbMW.Dispose()
 
         End If
     End Sub

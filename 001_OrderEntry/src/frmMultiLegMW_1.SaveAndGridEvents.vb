@@ -283,6 +283,8 @@ Partial Public Class frmMultiLegMW_1
          lfrmAddMultiLegMW.ShowDialog()
          ' After the dialog returns, it is closed explicitly if it never finished loading.
          If Not lfrmAddMultiLegMW.mLoaded Then lfrmAddMultiLegMW.Close()
+         RemoveHandler lfrmAddMultiLegMW.MarketWatchUpdated, AddressOf LoadMultiLegMW
+         lfrmAddMultiLegMW.Dispose()
       Catch ex As Exception
          MyMessage.Show(ex.Message, gstrMESSAGEBOX_CAPTION, Text, CustomDialogIcons.Question)
       End Try
@@ -481,9 +483,9 @@ Partial Public Class frmMultiLegMW_1
       Try
          larrMWColumns = mMarketwatchHelper.getMarketWatchControl.MW_Columns_Array
 
-         ' Without a separate owner, the MDI parent must be a frmMDI. If the cast throws, the
-         ' method returns without opening the depth view.
-         If SetMultiFrmOnwer Is Nothing Then
+         ' Without a separate owner, an MDI parent must be a frmMDI; with no MDI parent the main
+         ' MDI form is used. If the cast throws, the method returns without opening the depth view.
+         If SetMultiFrmOnwer Is Nothing AndAlso MdiParent IsNot Nothing Then
             lfrmTemp = CType(MdiParent, frmMDI)
          Else
             lfrmTemp = gfrmMDI
@@ -508,10 +510,8 @@ Partial Public Class frmMultiLegMW_1
    End Sub
 
    Private Sub MW_frexMultiLeg_TokenChangedInColumn(ByVal strToken As String, ByVal intColumn As Short, ByVal intRow As Short)
-      ' A change where the column index equals the row index does not mark the value as changed.
-      If intColumn <> intRow Then
-         mblnValueChanged = True
-      End If
+      ' Any token change in a column marks the value as changed.
+      mblnValueChanged = True
    End Sub
 
    ''' <summary>
@@ -626,9 +626,13 @@ Partial Public Class frmMultiLegMW_1
             tsHeaderDisplay.Visible = False
          ElseIf pstrMarket.Contains(gstrCOMEX) Then
             tlsHeaderModify.Text = gstrMODIFY & vbLf & pstrExchange
+            tlsHeaderModify.Visible = True
+            tlsHeaderCustom.Visible = False
             tsHeaderDisplay.Visible = False
          ElseIf pstrMarket.Contains(gstrCURRENCY) Then
             tlsHeaderModify.Text = gstrMODIFY & vbLf & pstrExchange
+            tlsHeaderModify.Visible = True
+            tlsHeaderCustom.Visible = False
             tsHeaderDisplay.Visible = False
          Else
             tlsHeaderModify.Visible = False

@@ -236,6 +236,7 @@ Partial Public Class frmMultiLegMW
             If (objAlert.mLoaded = False) Then
                 objAlert.Close()
             End If
+            objAlert.Dispose()
         Catch ex As Exception
             CommonDialog.MyMessage.Show(ex.Message, MSG_HEADER, Me.Text, CommonDialog.CustomDialogIcons.Error)
 

@@ -140,6 +140,7 @@ Partial Public Class frmMultiLegMW_1
                 frmMasters.OpenTrd(Moguls.GetTrade, Maps.SymbolName, Maps.Series, Maps.Symbol, Maps.InstrumentName)
             End If
         Catch ex As Exception
+            Logger.WriteLog(ex.ToString())
         End Try
         Cursor = Cursors.Default
     End Sub
@@ -186,6 +187,7 @@ Partial Public Class frmMultiLegMW_1
                 frmMasters.OpenNet(Moguls.GetAddressBook, Maps.SymbolName, Maps.Series, Maps.Symbol, Maps.InstrumentName)
             End If
         Catch ex As Exception
+            Logger.WriteLog(ex.ToString())
         End Try
 
         Cursor = Cursors.Default

@@ -163,6 +163,7 @@ Partial Public Class frmMultiLegMW
 
 
         Catch ee As Exception
+            Infrastructure.Logger.WriteLog("MW :frmMultiLegMW :OpenTradeBookGrid : " & ee.Message.ToString())
         End Try
         Me.Cursor = Cursors.Default
     End Sub
@@ -210,7 +211,7 @@ Partial Public Class frmMultiLegMW
 
             End If
         Catch ex As Exception
-
+            Infrastructure.Logger.WriteLog("MW :frmMultiLegMW :OpenNetPositionGrid : " & ex.Message.ToString())
         End Try
         Me.Cursor = Cursors.Default
     End Sub

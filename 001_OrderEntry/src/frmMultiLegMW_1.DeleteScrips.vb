@@ -344,6 +344,8 @@ Partial Public Class frmMultiLegMW_1
             If mobjCurrentlySelected.mstrDeleteRows.Contains(COMMA) Then
                 arrDeleteRows = mobjCurrentlySelected.mstrDeleteRows.Split(","c)
                 arrDeleteRows = RemoveDuplicates(arrDeleteRows)
+                ' Highest rows first, as each delete moves the rows below it up one.
+                Array.Sort(arrDeleteRows, Function(a, b) Val(b).CompareTo(Val(a)))
             End If
 
 
@@ -351,22 +353,22 @@ Partial Public Class frmMultiLegMW_1
             If MessageBox.Show(Me, MSG_DEL_ROWS, SHORT_APPLICATION_NAME, MessageBoxButtons.YesNo, MessageBoxIcon.Information, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then
                 For i = 0 To arrDeleteRows.Length - 1
                     If arrDeleteRows(i) <> BLANK_STRING Then
-                        intRowSelected = Convert.ToInt16(arrDeleteRows(0))
+                        intRowSelected = Convert.ToInt16(arrDeleteRows(i))
                         If mobjCurrentlySelected.MW_Rows_Array.Length > intRowSelected Then
                             objMultilegRow = mobjCurrentlySelected.MW_Rows_Array(intRowSelected)
                             If Not mblnFormIsInEdit Then
                                 If mblnUseLocalDB Then
                                     If mobjCurrentlySelected.MW_Rows_Array.Length = 0 Then Return
-                                    mobjMultiLegMarketWatchController.DeleteMarketWatchRow(mobjMultiLegMarketWatchController.MarketWatch.Id, Convert.ToInt16(arrDeleteRows(0)))
-                                    mobjCurrentlySelected.DeleteRow(Convert.ToInt16(arrDeleteRows(0)))
+                                    mobjMultiLegMarketWatchController.DeleteMarketWatchRow(mobjMultiLegMarketWatchController.MarketWatch.Id, Convert.ToInt16(arrDeleteRows(i)))
+                                    mobjCurrentlySelected.DeleteRow(Convert.ToInt16(arrDeleteRows(i)))
                                     mobjMarketWatchHelper.DeleteRow(Convert.ToInt16(arrDeleteRows(i)), objMultilegRow, False)
                                     Call RefreshMarketWatch(False)
                                 Else
-                                    mobjCurrentlySelected.DeleteRow(Convert.ToInt16(arrDeleteRows(0)))
+                                    mobjCurrentlySelected.DeleteRow(Convert.ToInt16(arrDeleteRows(i)))
                                     mobjMarketWatchHelper.DeleteRow(Convert.ToInt16(arrDeleteRows(i)), objMultilegRow, False)
 
                                 End If
-                                Call SelectMarketWatchCell(Convert.ToInt16(arrDeleteRows(0)), mobjCurrentlySelected.CurCol)
+                                Call SelectMarketWatchCell(Convert.ToInt16(arrDeleteRows(i)), mobjCurrentlySelected.CurCol)
                             Else
                                 MessageBox.Show(MSG_COMPLETE_ORD_RATIO, MSG_MULTI_LEG, MessageBoxButtons.OK, MessageBoxIcon.Information)
                             End If
@@ -452,13 +454,15 @@ Partial Public Class frmMultiLegMW_1
                 ' Only ZALVITRO equity keys open the ZALVITRO chart window, and its symbol and code come
                 ' from the looked-up script. Every other key falls back to scrip details.
                 If arr(1) = EX_ZALVITRO_VALUE AndAlso arr(2) = MKT_EQUITY_VALUE Then
-                    Dim pobjZALVITROCharts As New frmZALVITROCharts
-                    pobjZALVITROCharts.MdiParent = objSourceMDI
                     pobjScript = mobjContFact.GetScript(CInt(arr(1)), CLng(arr(0)), CInt(arr(2)))
-                    pobjZALVITROCharts.Symbol = pobjScript.Symbol
-                    pobjZALVITROCharts.ScripCode = pobjScript.Token
-                    pobjZALVITROCharts.Show()
-                    pobjZALVITROCharts.OpenReport()
+                    If Not pobjScript Is Nothing Then
+                        Dim pobjZALVITROCharts As New frmZALVITROCharts
+                        pobjZALVITROCharts.MdiParent = objSourceMDI
+                        pobjZALVITROCharts.Symbol = pobjScript.Symbol
+                        pobjZALVITROCharts.ScripCode = pobjScript.Token
+                        pobjZALVITROCharts.Show()
+                        pobjZALVITROCharts.OpenReport()
+                    End If
 
                 Else
                     Call ShowScripDetails(stKey)

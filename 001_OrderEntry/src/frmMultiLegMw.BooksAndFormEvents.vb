@@ -422,13 +422,15 @@ Partial Public Class frmMultiLegMW
             'if token belongs to ZALVITRO and the security is equity then open ZALVITRO Charts, else open charts on web
             If strToken(1) = Constants.General.EX_ZALVITRO_VALUE AndAlso strToken(2) = Constants.General.MKT_EQUITY_VALUE Then
                 Dim objSec As SecurityBase
-                Dim objNewZALVITROCharts As New frmZALVITROCharts
-                objNewZALVITROCharts.MdiParent = BaseForm
                 objSec = CType(ScripMaster.GetScript(CInt(strToken(1)), CLng(strToken(0)), CInt(strToken(2))), SecurityBase)
-                objNewZALVITROCharts.Symbol = objSec.Symbol
-                objNewZALVITROCharts.ScripCode = CStr(objSec.Token)
-                objNewZALVITROCharts.Show()
-                objNewZALVITROCharts.OpenReport()
+                If Not objSec Is Nothing Then
+                    Dim objNewZALVITROCharts As New frmZALVITROCharts
+                    objNewZALVITROCharts.MdiParent = BaseForm
+                    objNewZALVITROCharts.Symbol = objSec.Symbol
+                    objNewZALVITROCharts.ScripCode = CStr(objSec.Token)
+                    objNewZALVITROCharts.Show()
+                    objNewZALVITROCharts.OpenReport()
+                End If
             Else
                 LaunchWebCharts(pstrToken)
             End If

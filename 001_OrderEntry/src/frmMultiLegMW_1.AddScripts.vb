@@ -119,6 +119,7 @@ Partial Public Class frmMultiLegMW_1
 
                             lobjMarketWatchToken.RowState = 1
                             larrNewRowWatchTokens.Add(lobjMarketWatchToken)
+                            marketWatchTokensList.Add(lobjMarketWatchToken)
                         Else
                             larrData.AddRange(GetScriptData(lintPosition))
                             larrPosition.AddRange(GetFormatPositions(0, False, lintMaxRow))
@@ -260,9 +261,9 @@ Partial Public Class frmMultiLegMW_1
                         ' This tells the search form the pick was already present.
                         Me.mTSearch.gblnAlreadyAddedAdvSearch = True
                     End If
-                    ' A duplicate ends the whole call. Scripts already gathered earlier in this
-                    ' batch are not saved, sent, announced or added to the grid.
-                    Exit Sub
+                    ' A duplicate ends the loop. Scripts already gathered earlier in this
+                    ' batch are still saved, sent, announced and added to the grid.
+                    Exit For
                 Else
                     If mTSearch IsNot Nothing Then
                         Me.mTSearch.gblnAlreadyAddedAdvSearch = False
@@ -294,6 +295,7 @@ Partial Public Class frmMultiLegMW_1
                             lobjMarketWatchToken.RowNumber = lintMaxRow
                             lobjMarketWatchToken.RowState = 1
                             larrNewRowWatchTokens.Add(lobjMarketWatchToken)
+                            marketWatchTokensList.Add(lobjMarketWatchToken)
                         Else
                             larrData.AddRange(GetScriptData(lintPosition))
                             larrPosition.AddRange(GetFormatPositions(0, False, lintMaxRow))
@@ -610,14 +612,14 @@ Partial Public Class frmMultiLegMW_1
                         lstrDataArray(57) = lobjScript.Id & STR_CONSTANT_UNDERSCORE & lobjScript.ExchangeId & STR_CONSTANT_UNDERSCORE & lobjScript.MarketId
                     End If
                 End If
-                ' The type test is exact, so a subclass of SecurityBase or ContractBase gets none
-                ' of these fields.
-                If lobjScript.GetType() Is GetType(SecurityBase) Then
+                ' A subclass of SecurityBase or ContractBase gets the same fields as its base
+                ' class.
+                If TypeOf lobjScript Is SecurityBase Then
                     Dim lobjSecurityData As SecurityBase = lobjScript
                     If lintPosition >= 38 Then
                         lstrDataArray(38) = lobjSecurityData.Series
                     End If
-                    If pobjMWToken.ExchangeId = EX_ZALVITRO_VALUE Then
+                    If pobjMWToken.ExchangeId = EX_ZALVITRO_VALUE AndAlso TypeOf lobjSecurityData Is ZALVITROSecurity Then
                         If lintPosition >= 44 Then
                             lstrDataArray(44) = CType(lobjSecurityData, ZALVITROSecurity).Group
                         End If
@@ -631,7 +633,7 @@ Partial Public Class frmMultiLegMW_1
                     If lintPosition >= 45 Then
                         lstrDataArray(45) = lobjSecurityData.Name
                     End If
-                ElseIf lobjScript.GetType() Is GetType(ContractBase) Then
+                ElseIf TypeOf lobjScript Is ContractBase Then
                     Dim lobjSecurityData As ContractBase = lobjScript
 
                     If lintPosition >= 39 Then

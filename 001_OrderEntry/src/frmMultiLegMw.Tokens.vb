@@ -558,8 +558,7 @@ Partial Public Class frmMultiLegMW
 
                 End If
 
-                ' The type comparison is exact, so a subclass of these types falls through to the
-                ' ContractBase cast.
+                ' The type comparison is exact, and only a contract reaches the ContractBase cast.
                 If objScript.GetType Is GetType(Utilities.SecurityBase) Then
                     Dim objEQScript As Utilities.SecurityBase = CType(objScript, Utilities.SecurityBase)
                     If 38 <= totalFieldCount Then arrValues(38) = objEQScript.Series
@@ -579,7 +578,7 @@ Partial Public Class frmMultiLegMW
                 ElseIf objScript.GetType Is GetType(Utilities.NSESecurity) Then
                     Dim objNSESecurity As Utilities.NSESecurity = CType(objScript, Utilities.NSESecurity)
                     If 46 <= totalFieldCount Then arrValues(46) = CStr(objNSESecurity.BoardLotQuantity)
-                Else
+                ElseIf TypeOf objScript Is Utilities.ContractBase Then
                     Dim objContract As Utilities.ContractBase = CType(objScript, Utilities.ContractBase)
                     If 39 <= totalFieldCount Then arrValues(39) = objContract.InstrumentName
                     If 40 <= totalFieldCount Then arrValues(40) = CStr(objContract.ExpiryDate)

@@ -169,9 +169,10 @@ Public Class frmMulticastSettings
             txtClientListenIP.Text = strClientListenIP
             txtClientListenPort.Text = CStr(intClientListenPort)
         Catch ex As Exception
-            ' Load errors are only logged. The form stays open with whatever fields were filled
-            ' before the failure.
+            ' Load errors are logged and shown to the user. The form stays open with whatever
+            ' fields were filled before the failure.
             WriteLog("frmMulticastSettings_Load - " & ex.Message)
+            MessageBox.Show("frmMulticastSettings_Load - " & ex.Message)
         End Try
     End Sub
 
@@ -298,15 +299,15 @@ Public Class frmMulticastSettings
                 strError = MsgBoxConstants.Curr_Mcast_IP_Invalid
             ElseIf ckbCommodityMulticast.Checked = True AndAlso (IsValidIPAddress(txtCommMulticastIP.Text) = False) Then
                 strError = MsgBoxConstants.Comm_Mcast_IP_Invalid
-            ElseIf ckbEQMulticast.Checked = True AndAlso (IsNumeric(txtEQMulticastPort.Text) = False) Then
+            ElseIf ckbEQMulticast.Checked = True AndAlso (IsValidPort(txtEQMulticastPort.Text) = False) Then
                 strError = MsgBoxConstants.EQ_Port_Invalid
-            ElseIf ckbDerivativeMulticast.Checked = True AndAlso (IsNumeric(txtDerMulticastPort.Text) = False) Then
+            ElseIf ckbDerivativeMulticast.Checked = True AndAlso (IsValidPort(txtDerMulticastPort.Text) = False) Then
                 strError = MsgBoxConstants.Der_Port_Invalid
-            ElseIf ckbDerivativeMulticastLPP.Checked = True AndAlso (IsNumeric(txtDerLPPMulticastPort.Text) = False) Then
+            ElseIf ckbDerivativeMulticastLPP.Checked = True AndAlso (IsValidPort(txtDerLPPMulticastPort.Text) = False) Then
                 strError = MsgBoxConstants.DerLPP_Port_Invalid
-            ElseIf ckbCurrencyMulticast.Checked = True AndAlso (IsNumeric(txtCurrMulticastPort.Text) = False) Then
+            ElseIf ckbCurrencyMulticast.Checked = True AndAlso (IsValidPort(txtCurrMulticastPort.Text) = False) Then
                 strError = MsgBoxConstants.Curr_Port_Invalid
-            ElseIf ckbCommodityMulticast.Checked = True AndAlso (IsNumeric(txtCommMulticastPort.Text) = False) Then
+            ElseIf ckbCommodityMulticast.Checked = True AndAlso (IsValidPort(txtCommMulticastPort.Text) = False) Then
                 strError = MsgBoxConstants.Comm_Port_Invalid
             ElseIf ckbEQMulticast.Checked = True AndAlso (cboEQInterfaceIP.SelectedItem IsNot Nothing AndAlso IsValidIPAddress(cboEQInterfaceIP.SelectedItem.ToString()) = False) Then
                 strError = MsgBoxConstants.EQ_interfaceIP_Invalid
@@ -320,7 +321,7 @@ Public Class frmMulticastSettings
                 strError = MsgBoxConstants.Comm_interfaceIP_Invalid
             ElseIf IsValidIPAddress(txtClientListenIP.Text) = False Then
                 strError = MsgBoxConstants.Client_Listen_IP_Invalid
-            ElseIf IsNumeric(txtClientListenPort.Text) = False Then
+            ElseIf IsValidPort(txtClientListenPort.Text) = False Then
                 strError = MsgBoxConstants.Client_Listen_Port_Invalid
             End If
 
@@ -333,8 +334,8 @@ Public Class frmMulticastSettings
 
                 ' All five ports are converted, including those of unchecked segments. Each box
                 ' must therefore still hold a number, or CInt throws and the save ends in the
-                ' catch with nothing written. IsNumeric admits decimals, and CInt rounds them to
-                ' even, so 2.5 becomes 2 and 3.5 becomes 4.
+                ' catch with nothing written. The box of an unchecked segment is not validated,
+                ' and CInt rounds a decimal there to even, so 2.5 becomes 2 and 3.5 becomes 4.
                 intEQMulticastPort = CInt(txtEQMulticastPort.Text)
                 intDerMulticastPort = CInt(txtDerMulticastPort.Text)
                 intDerLPPMulticastPort = CInt(txtDerLPPMulticastPort.Text)
@@ -422,7 +423,7 @@ Public Class frmMulticastSettings
                 MessageBox.Show(strError)
             End If
         Catch ex As Exception
-            ' Save errors are shown to the user as well as logged, unlike load errors.
+            ' Save errors are shown to the user as well as logged.
             WriteLog("SaveMulticastSettings - " & ex.Message)
             MessageBox.Show("SaveMulticastSettings - " & ex.Message)
         End Try
@@ -465,6 +466,11 @@ Public Class frmMulticastSettings
         End If
 
 L0:
+    End Function
+
+    Private Function IsValidPort(ByVal strPort As String) As Boolean
+        Dim intPort As Integer
+        Return Integer.TryParse(strPort, intPort) AndAlso intPort >= IPEndPoint.MinPort AndAlso intPort <= IPEndPoint.MaxPort
     End Function
 
     ''' <summary>

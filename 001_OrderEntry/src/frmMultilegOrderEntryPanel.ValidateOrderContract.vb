@@ -201,7 +201,7 @@ Partial Public Class frmMultilegOrderEntryPanel
 
                     Dim lngTotalQty As Long
                     If Not objMultiLegOrderEntryControl.ScriptDetail.MarketId = MKT_EQUITY_VALUE Then
-                        lngTotalQty = CLng(Long.Parse(objMultiLegOrderEntryControl.GetTxtInstrumentMinQty.Text) Mod Long.Parse(objMultiLegOrderEntryControl.GetTxtInstrumentMinQty.Text))
+                        lngTotalQty = CLng(Long.Parse(objMultiLegOrderEntryControl.GetTxtInstrumentMinQty.Text) Mod objContractBase.BoardLotQuantity)
                         If lngTotalQty <> 0 Then
                             strErrorMessage = LSTT613 & objContractBase.BoardLotQuantity
 
@@ -210,7 +210,7 @@ Partial Public Class frmMultilegOrderEntryPanel
                             Return False
                         End If
                     Else
-                        lngTotalQty = CLng(Long.Parse(objMultiLegOrderEntryControl.GetTxtInstrumentMinQty.Text) Mod Long.Parse(objMultiLegOrderEntryControl.GetTxtInstrumentMinQty.Text))
+                        lngTotalQty = CLng(Long.Parse(objMultiLegOrderEntryControl.GetTxtInstrumentMinQty.Text) Mod objSecurityBase.BoardLotQuantity)
                         If lngTotalQty <> 0 Then
                             strErrorMessage = LSTT613 & objSecurityBase.BoardLotQuantity
 

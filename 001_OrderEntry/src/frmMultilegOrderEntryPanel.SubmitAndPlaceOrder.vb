@@ -441,11 +441,11 @@ Partial Public Class frmMultilegOrderEntryPanel
                             If m_ExchangeName = EX_ZALVITRO_VALUE AndAlso (objMLOE.ScriptDetail.MarketId = MKT_DERIVATIVE_VALUE OrElse objMLOE.ScriptDetail.MarketId = MKT_CURRENCY_VALUE) AndAlso CDec(CType(objMLOE.TxtPrice, TextBox).Text) > 0 Then
                                 If objContractBase.IsDefaultOrdSettings AndAlso IsNumeric(objContractBase.defaultProtPer) AndAlso CDbl(objContractBase.defaultProtPer) > 0 Then
                                     'Check default protection
-                                    arrValues(36) = CDbl(objContractBase.defaultProtPer) * 100000000.0
+                                    arrValues(16) = CDbl(objContractBase.defaultProtPer) * 100000000.0
                                 Else
                                     'If no instr level default Protection is specified then check the global level default protection limit
                                     If gobjSendReceiveMessages.SEBIDefaultProtectiionPerFtd > 0 Then
-                                        arrValues(36) = gobjSendReceiveMessages.SEBIDefaultProtectiionPerFtd * 100000000.0
+                                        arrValues(16) = gobjSendReceiveMessages.SEBIDefaultProtectiionPerFtd * 100000000.0
                                     Else
                                         arrValues(16) = EMPTY_STRING
                                     End If
@@ -524,7 +524,7 @@ Partial Public Class frmMultilegOrderEntryPanel
                 arrValues(31) = Settings.gUserId
 
             Else
-                arrValues(20) = CLIENT_VALUE
+                arrValues(23) = CLIENT_VALUE
                 arrValues(28) = cmbBOId.Text.Trim
                 ' If the box still shows the sub-user detail, the sub-user's back office id is
                 ' sent instead of the typed text.
@@ -564,9 +564,10 @@ Partial Public Class frmMultilegOrderEntryPanel
 
 
         Catch objException As Exception
-            ' Any failure, such as a non-numeric price reaching CDec, is logged, and the array is
-            ' still returned as filled so far.
+            ' Any failure, such as a non-numeric price reaching CDec, is logged and then rethrown,
+            ' so no partly filled array is returned.
             Logger.WriteLog(Language.OrderValueError & objException.Message)
+            Throw
         End Try
 
         Return arrValues

@@ -6,6 +6,12 @@ Imports Constants.General
 Partial Public Class frmMultilegOrderEntryPanel
     Inherits cmpForm
 
+    Private mobjExchangeChangedHandler As EventHandler = AddressOf DrpExchange_SelectedValueChanged
+    Private mobjWatchSelectHandler As EventHandler = AddressOf btnbrowse_Click_WhenSelectFromWatch
+    Private mobjWatchSelectCashHandler As EventHandler = AddressOf btnbrowse_Click_WhenSelectFromWatchCash
+    Private mobjLeg1AccGrpHandler As EventHandler = AddressOf leg1Accgrp
+    Private mobjLeg2AccGrpHandler As EventHandler = AddressOf leg2accgrp
+
 #Region " Set Default Script(s) "
 
     Public Sub SetDefaultScript(ByVal pobjScriptInfoHash As ArrayList, Optional ByVal Mode As Char = Nothing, Optional ByVal buysellindicator As Integer = Nothing)
@@ -383,15 +389,19 @@ Partial Public Class frmMultilegOrderEntryPanel
                                     objNewUserControlMLEntry.SymbolControl2.Enabled = False
                                     objNewUserControl.SymbolControl2.Enabled = False
 
-                                    ' AddHandler does not look for an earlier subscription, so
-                                    ' each pass through this branch adds another one. leg1Accgrp
+                                    ' Each handler is removed before it is added, so repeated
+                                    ' passes through this branch keep one subscription. leg1Accgrp
                                     ' is attached to the combo of the control at index 3, and
                                     ' leg2accgrp to the one at index 4. btnbrwsebtn must be a
                                     ' ComboBox for these casts.
-                                    AddHandler objNewUserControlMLEntry.ExchangeControl.TextChanged, AddressOf DrpExchange_SelectedValueChanged
-                                    AddHandler objNewUserControlMLEntry.ExpBtnDerBrowse.TextChanged, AddressOf btnbrowse_Click_WhenSelectFromWatch
-                                    AddHandler CType(objNewUserControlMLEntry.btnbrwsebtn, ComboBox).SelectedIndexChanged, AddressOf leg1Accgrp
-                                    AddHandler CType(objNewUserControl.btnbrwsebtn, ComboBox).SelectedIndexChanged, AddressOf leg2accgrp
+                                    RemoveHandler objNewUserControlMLEntry.ExchangeControl.TextChanged, mobjExchangeChangedHandler
+                                    AddHandler objNewUserControlMLEntry.ExchangeControl.TextChanged, mobjExchangeChangedHandler
+                                    RemoveHandler objNewUserControlMLEntry.ExpBtnDerBrowse.TextChanged, mobjWatchSelectHandler
+                                    AddHandler objNewUserControlMLEntry.ExpBtnDerBrowse.TextChanged, mobjWatchSelectHandler
+                                    RemoveHandler CType(objNewUserControlMLEntry.btnbrwsebtn, ComboBox).SelectedIndexChanged, mobjLeg1AccGrpHandler
+                                    AddHandler CType(objNewUserControlMLEntry.btnbrwsebtn, ComboBox).SelectedIndexChanged, mobjLeg1AccGrpHandler
+                                    RemoveHandler CType(objNewUserControl.btnbrwsebtn, ComboBox).SelectedIndexChanged, mobjLeg2AccGrpHandler
+                                    AddHandler CType(objNewUserControl.btnbrwsebtn, ComboBox).SelectedIndexChanged, mobjLeg2AccGrpHandler
 
                                 Else
                                     ' Contracts at or below the Id bound must come from ZALVITRO. Other
@@ -399,6 +409,7 @@ Partial Public Class frmMultilegOrderEntryPanel
                                     ' filled.
                                     If Not CType(pobjScriptInfoHash.Item(k), OrderEntry.OrderInfo).ExchangeID = EX_ZALVITRO_VALUE Then
                                         MyMessage.Show(MultilegNSEScriptError, ClientLimitationIssue, Me.Text, CustomDialogIcons.Error_Renamed)
+                                        Me.ResumeLayout()
                                         Exit Sub
                                     End If
                                     Me.DrpExchange.Enabled = True
@@ -418,8 +429,10 @@ Partial Public Class frmMultilegOrderEntryPanel
                                     ' In this path the text of leg two's exchange and browse
                                     ' controls reruns the cash-side watch selection. It is also
                                     ' run once now.
-                                    AddHandler objNewUserControlMLEntry.ExchangeControl.TextChanged, AddressOf btnbrowse_Click_WhenSelectFromWatchCash
-                                    AddHandler objNewUserControlMLEntry.ExpBtnDerBrowse.TextChanged, AddressOf btnbrowse_Click_WhenSelectFromWatchCash
+                                    RemoveHandler objNewUserControlMLEntry.ExchangeControl.TextChanged, mobjWatchSelectCashHandler
+                                    AddHandler objNewUserControlMLEntry.ExchangeControl.TextChanged, mobjWatchSelectCashHandler
+                                    RemoveHandler objNewUserControlMLEntry.ExpBtnDerBrowse.TextChanged, mobjWatchSelectCashHandler
+                                    AddHandler objNewUserControlMLEntry.ExpBtnDerBrowse.TextChanged, mobjWatchSelectCashHandler
                                     btnbrowse_Click_WhenSelectFromWatchCash()
 
                                     ' In this path these header controls are enabled without
@@ -1136,8 +1149,10 @@ Partial Public Class frmMultilegOrderEntryPanel
 
                             ' In the equity path the text of leg two's exchange and browse
                             ' controls reruns the cash-side watch selection.
-                            AddHandler objNewUserControlMLEntry.ExchangeControl.TextChanged, AddressOf btnbrowse_Click_WhenSelectFromWatchCash
-                            AddHandler objNewUserControlMLEntry.ExpBtnDerBrowse.TextChanged, AddressOf btnbrowse_Click_WhenSelectFromWatchCash
+                            RemoveHandler objNewUserControlMLEntry.ExchangeControl.TextChanged, mobjWatchSelectCashHandler
+                            AddHandler objNewUserControlMLEntry.ExchangeControl.TextChanged, mobjWatchSelectCashHandler
+                            RemoveHandler objNewUserControlMLEntry.ExpBtnDerBrowse.TextChanged, mobjWatchSelectCashHandler
+                            AddHandler objNewUserControlMLEntry.ExpBtnDerBrowse.TextChanged, mobjWatchSelectCashHandler
 
                             objNewUserControl.SymbolControl3.Enabled = False
                             objNewUserControl.SymbolControl2.Enabled = False
@@ -1272,11 +1287,15 @@ Partial Public Class frmMultilegOrderEntryPanel
 
                             objNewUserControlMLEntry.Qty = CStr(scrip.BoardLotQuantity)
 
-                            ' The side for leg two is picked before TotalNoLeg is raised for it at
-                            ' the block below, so it reads the count left by leg one. Leg one sets
-                            ' the count to 1, so leg two gets BUY and the side-1 price. Legs three
-                            ' and four then see counts 3 and 4, giving BUY and SELL. Moving the
-                            ' increment above this check changes leg two to SELL.
+                            Me.SuspendLayout()
+                            Me.Height = Me.Height + 30
+                            Me.TotalNoLeg += 1
+                            Me.FormBorderStyle = FormBorderStyle.FixedSingle
+                            Me.ResumeLayout()
+
+                            ' The side for leg two is picked after TotalNoLeg is raised for it just
+                            ' above, so leg two sees count 2 and gets SELL and the side-2 price.
+                            ' Legs three and four then see counts 3 and 4, giving BUY and SELL.
                             If TotalNoLeg Mod 2 = 0 Then
                                 objNewUserControlMLEntry.BuySell = SELL
                                 objNewUserControlMLEntry.Rate = PriceManager.GetCurrentlySelectedScriptPrice(uniqueid, 2)
@@ -1287,12 +1306,6 @@ Partial Public Class frmMultilegOrderEntryPanel
 
                             SetACGroupCombo(objNewUserControlMLEntry.UniqueIdentifier)
                             mobjTokenList.Add(objNewUserControlMLEntry.UniqueIdentifier)
-
-                            Me.SuspendLayout()
-                            Me.Height = Me.Height + 30
-                            Me.TotalNoLeg += 1
-                            Me.FormBorderStyle = FormBorderStyle.FixedSingle
-                            Me.ResumeLayout()
 
                             CType(CType(Me.pnlBase.Controls.Item(kj - 2), MultiLegOrderEntryControl).ExpBtnCashBrowse, ComboBox).Text = BLANK_SPACE
                             CType(CType(Me.pnlBase.Controls.Item(kj - 2), MultiLegOrderEntryControl).ExpCutControl, ComboBox).Text = BLANK_SPACE

@@ -69,8 +69,8 @@ Partial Public Class frmMultiLegMW : Inherits cmpForm : Implements IBaseForm
                     End If
 
                     marrSearchColumns.Add(gobjWinClientCSUserParameters.LoginKeyName)
-                    marrSearchColumns.Add(gobjWinClientCSUserParameters.LoginKeyValue)
-                    arrColumns.Add(gobjWinClientCSUserParameters.ThickClientParameter)
+                    arrColumns.Add(gobjWinClientCSUserParameters.LoginKeyValue)
+                    marrSearchColumns.Add(gobjWinClientCSUserParameters.ThickClientParameter)
                     arrColumns.Add(gobjWinClientCSUserParameters.ThickClientValue)
 
                     mstrRecords = RequestStoreInBackOffice(lstrUrl, marrSearchColumns.ToArray(GetType(String)), arrColumns.ToArray(GetType(String)), False, Nothing, False, ApplicationConstants.C_EMPTY)

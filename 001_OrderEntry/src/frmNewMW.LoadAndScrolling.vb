@@ -37,6 +37,7 @@ Partial Public Class frmNewMW
                 If gblnMarketWatchLocal = True OrElse mblnIsTemporaryMarketWatch Then
                     mobjTempMarketWatchController = New ZALRORO.LocalMarketWatch.MarketWatchController(gobjUtilityLoginDetails.UserId, gobjSQLLiteUserScreenFieldsCon, pintMarketWatchId)
                     strCheck = GetDataFromLocalDB(mobjTempMarketWatchController, Nothing)
+                    mlngMarketWatchId = pintMarketWatchId
                 Else
                     'Get The Rows From the server 
                     Dim astrValues, astrKeys As ArrayList
@@ -60,11 +61,11 @@ Partial Public Class frmNewMW
 
 
                     ' Keys and values pair up by position, so LoginKeyName matches
-                    ' ThickClientParameter and LoginKeyValue matches ThickClientValue. Adding to
+                    ' LoginKeyValue and ThickClientParameter matches ThickClientValue. Adding to
                     ' one list without the other shifts every later pair.
                     astrKeys.Add(gobjUtilityConnParameters.LoginKeyName)
-                    astrKeys.Add(gobjUtilityConnParameters.LoginKeyValue)
-                    astrValues.Add(gobjUtilityConnParameters.ThickClientParameter)
+                    astrValues.Add(gobjUtilityConnParameters.LoginKeyValue)
+                    astrKeys.Add(gobjUtilityConnParameters.ThickClientParameter)
                     astrValues.Add(gobjUtilityConnParameters.ThickClientValue)
 
 
@@ -186,7 +187,7 @@ Partial Public Class frmNewMW
                 objStyle1.Setters.Add(New Setter(System.Windows.Controls.Primitives.DataGridColumnHeader.SeparatorVisibilityProperty, Visibility.Visible))
 
 
-                gfrmActiveMW.mainWindow.objMKtWatchVM.dataGrid.ColumnHeaderStyle = objStyle1
+                mainWindow.objMKtWatchVM.dataGrid.ColumnHeaderStyle = objStyle1
 
                 For intI As Integer = 0 To mainWindow.objMKtWatchVM.dataGrid.Columns.Count - 1
 

@@ -608,8 +608,8 @@ Partial Module modMDI
                 _istrPara.Add(PROXY_STRING)
             End If
             _istrName.Add(gobjUtilityConnParameters.LoginKeyName)
-            _istrName.Add(gobjUtilityConnParameters.LoginKeyValue)
-            _istrPara.Add(gobjUtilityConnParameters.ThickClientParameter)
+            _istrPara.Add(gobjUtilityConnParameters.LoginKeyValue)
+            _istrName.Add(gobjUtilityConnParameters.ThickClientParameter)
             _istrPara.Add(gobjUtilityConnParameters.ThickClientValue)
 
             Dim objData As String = GetDataFromServer(MarketwatchConstants.URL_LIST_ARBITRAGE_MARKET_WATCH, CType(_istrName.ToArray(GetType(String)), String()), _

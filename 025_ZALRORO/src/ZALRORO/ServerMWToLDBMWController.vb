@@ -133,9 +133,9 @@ Public Class ServerMWToLDBMWController
         ' Names and values are paired by position. Both lists must stay the same length and in the
         ' same order.
         objTempRow.Add(g.LoginKeyName)
-        objTempRow.Add(g.LoginKeyValue)
+        objTempRowValue.Add(g.LoginKeyValue)
 
-        objTempRowValue.Add(g.ThickClientParameter)
+        objTempRow.Add(g.ThickClientParameter)
         objTempRowValue.Add(g.ThickClientValue)
 
 

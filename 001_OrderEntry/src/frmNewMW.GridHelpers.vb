@@ -498,8 +498,8 @@ Partial Public Class frmNewMW
                 Else
                     If mainWindow.objMKtWatchVM.dataGrid.SelectedIndex > 0 Then
                         mainWindow.objMKtWatchVM.dataGrid.SelectedIndex -= 1
+                        mainWindow.objMKtWatchVM.dataGrid.ScrollIntoView(mainWindow.objMKtWatchVM.dataGrid.SelectedItem)
                     End If
-                    mainWindow.objMKtWatchVM.dataGrid.ScrollIntoView(mainWindow.objMKtWatchVM.dataGrid.SelectedItem)
                     e.Handled = True
                 End If
             End If

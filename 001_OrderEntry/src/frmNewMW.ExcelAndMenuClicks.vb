@@ -47,7 +47,7 @@ Partial Public Class frmNewMW
 
             Dim strMsg As String
             Dim blnMarketWatchChanged As Boolean
-            blnMarketWatchChanged = MarketWatchVM.hasMarketWatchChanged
+            blnMarketWatchChanged = MarketWatchVM.hasMarketWatchChanged AndAlso IsTemporaryMarketWatch = False
 
             ' The prompt appears for a column reorder even on a temporary market watch. Symbol
             ' changes only trigger it when the watch is not temporary.
@@ -462,9 +462,9 @@ Partial Public Class frmNewMW
                         If mainWindow.dataGridViewInVM.Columns.Item(shtColCount).Visibility = Windows.Visibility.Visible Then
 
                             ' The lookup key is the column Header. An unmatched header gives
-                            ' Nothing, the next line throws, and the rest of MarketFields is
-                            ' abandoned.
+                            ' Nothing, and that column is skipped.
                             Dim objMWCol As MultiLegMW.MWColumn = mHashMWCols.Item(mainWindow.dataGridViewInVM.Columns.Item(shtColCount).Header)
+                            If objMWCol Is Nothing Then Continue For
 
                             writer.WriteStartElement("MarketField") 'marketwatchfield
 

@@ -123,6 +123,7 @@ Partial Public Class frmNewMW
                 myCommandSqlite = Nothing
             Catch ex As Exception
                 Logger.WriteLog("Error in mntOpenMarketWatch.Click insert global database row already present " & ex.StackTrace & ex.Message)
+                myConnectionSqlite.Close()
             End Try
         End If
 
@@ -148,7 +149,9 @@ Partial Public Class frmNewMW
         ' This call is required by the Windows Form Designer.
         InitializeComponent()
         ''Start of- Handlers
+        RemoveHandler Close_BroadcastControllerTimer.Elapsed, AddressOf Close_BroadcastControllerHandler
         AddHandler Close_BroadcastControllerTimer.Elapsed, AddressOf Close_BroadcastControllerHandler
+        RemoveHandler Open_BroadcastControllerTimer.Elapsed, AddressOf Open_BroadcastControllerHandler
         AddHandler Open_BroadcastControllerTimer.Elapsed, AddressOf Open_BroadcastControllerHandler
 
     End Sub
@@ -333,6 +336,7 @@ Partial Public Class frmNewMW
                 frmMasters.OpenTrd("frmListTrades", gstrCMSymbol, gstrCMSeries, gstrFNOSymbol, gstrFNOInstrumentName)
             End If
         Catch ex As Exception
+            Logger.WriteLog("Error: while opening trade book from MW " + ex.Message.ToString)
         End Try
         Me.Cursor = Cursors.Default
     End Sub
@@ -376,6 +380,7 @@ Partial Public Class frmNewMW
                 frmMasters.OpenNet("frmListNetPosition", gstrCMSymbol, gstrCMSeries, gstrFNOSymbol, gstrFNOInstrumentName)
             End If
         Catch ex As Exception
+            Logger.WriteLog("Error: while opening net position from MW " + ex.Message.ToString)
         End Try
         Me.Cursor = Cursors.Default
     End Sub

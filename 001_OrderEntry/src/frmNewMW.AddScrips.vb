@@ -58,6 +58,7 @@ Partial Public Class frmNewMW
                     Dim lstrLine As String = lstrReader.ReadLine()
                     If lstrLine IsNot Nothing AndAlso lstrLine.Trim().Length > 0 Then
                         lstrScrip = lstrLine.Split(","c)
+                        lobjScrip = Nothing
                         If Not lstrScrip Is Nothing Then
                             ' An eight-field line supplies exchange, market and fields 2 to 7 for
                             ' the contract lookup. Field 5 is converted to the long expiry form
@@ -103,6 +104,8 @@ Partial Public Class frmNewMW
                 End While
             Catch ex As Exception
                 Logger.WriteLog("Error in mntAddScripsFromFile_Click" & ex.Message)
+                MyMessage.Show("Unable to add scrip.", gstrMyTitle, Me.Text, CustomDialogIcons.Information)
+                Return
             Finally
                 If lstrReader IsNot Nothing Then
                     lstrReader.Close()
@@ -112,13 +115,14 @@ Partial Public Class frmNewMW
 
             Try
 
-                ' Errors while adding the file's scrips are swallowed.
+                ' Errors while adding the file's scrips are logged and reported.
                 Me.AddSearchedScrips(Nothing, lobjScripCollection, False)
                 lobjScripCollection.Clear()
                 lobjScripCollection = Nothing
 
             Catch ex As Exception
-
+                Logger.WriteLog("Error in mntAddScripsFromFile_Click" & ex.Message)
+                MyMessage.Show("Unable to add scrip.", gstrMyTitle, Me.Text, CustomDialogIcons.Information)
             End Try
 
 
@@ -604,7 +608,7 @@ Partial Public Class frmNewMW
                         larrFieldValues(57) = lobjScript.Id & "^" & lobjScript.ExchangeId & "^" & lobjScript.MarketId
                     End If
                 End If
-                If lobjScript.GetType Is GetType(Utilities.SecurityBase) Then
+                If TypeOf lobjScript Is Utilities.SecurityBase Then
                     Dim lobjSecutiry As Utilities.SecurityBase = CType(lobjScript, Utilities.SecurityBase)
                     If Not 38 > lintArrayLastIndex Then
                         larrFieldValues(38) = lobjSecutiry.Series

@@ -483,9 +483,9 @@ Partial Public Class frmMultiLegMW_1
             If pobjMWTokensRowWise Is Nothing Then
                 objMWTokensRowWise = pobjMarketWatchController.MWTokensRowWise
                 ' The row count is the total number of tokens divided by the number of legs, for
-                ' example 10 tokens over 2 legs gives 5 rows. CInt rounds any fractional result to
-                ' the nearest even number.
-                intNoOfMWTokens = CInt(pobjMarketWatchController.MarketWatchTokens.Count / pobjMarketWatchController.MarketWatch.NoOfLegs)
+                ' example 10 tokens over 2 legs gives 5 rows. A fractional result is rounded up so
+                ' a partial row is kept.
+                intNoOfMWTokens = CInt(Math.Ceiling(pobjMarketWatchController.MarketWatchTokens.Count / pobjMarketWatchController.MarketWatch.NoOfLegs))
             Else
                 objMWTokensRowWise = pobjMWTokensRowWise
                 intNoOfMWTokens = pobjMWTokensRowWise.Length

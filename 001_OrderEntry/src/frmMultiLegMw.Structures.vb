@@ -89,9 +89,9 @@ Partial Public Class frmMultiLegMW
             If pobjMWTokensRowWise Is Nothing Then
                 mMWTokensRowWise = pobjMarketWatchController.MWTokensRowWise
                 ' Rows are the total token count divided by the number of legs, e.g. 6 tokens
-                ' across 3 legs gives 2 rows. The Double result is rounded when stored as Integer,
-                ' e.g. 2.5 becomes 2.
-                lngRows = pobjMarketWatchController.MarketWatchTokens.Count / pobjMarketWatchController.MarketWatch.NoOfLegs
+                ' across 3 legs gives 2 rows. The Double result is rounded up so a partial row is
+                ' kept, e.g. 2.5 becomes 3.
+                lngRows = CInt(Math.Ceiling(pobjMarketWatchController.MarketWatchTokens.Count / pobjMarketWatchController.MarketWatch.NoOfLegs))
             Else
                 mMWTokensRowWise = pobjMWTokensRowWise
                 ' When the caller supplies the row-wise grid, the row count comes from its length

@@ -259,10 +259,10 @@ Partial Public Class frmNewMW
             ' from the token count.
             If pobjMWTokensRowWise Is Nothing Then
                 arrMWTokensTemp = pobjMarketWatchController.MWTokensRowWise
-                ' "/" divides as Double and the Integer assignment rounds to even: 7 tokens over 2
-                ' legs gives 4 rows, 5 over 2 gives 2. With NoOfLegs 0 the conversion throws and
-                ' the empty builder is returned.
-                intNoOfRows = pobjMarketWatchController.MarketWatchTokens.Count / pobjMarketWatchController.MarketWatch.NoOfLegs
+                ' "/" divides as Double and the result is rounded up so a partial row is kept: 7
+                ' tokens over 2 legs gives 4 rows, 5 over 2 gives 3. With NoOfLegs 0 the conversion
+                ' throws and the empty builder is returned.
+                intNoOfRows = CInt(Math.Ceiling(pobjMarketWatchController.MarketWatchTokens.Count / pobjMarketWatchController.MarketWatch.NoOfLegs))
             Else
                 arrMWTokensTemp = pobjMWTokensRowWise
                 intNoOfRows = pobjMWTokensRowWise.Length
@@ -345,9 +345,8 @@ Partial Public Class frmNewMW
                 For intLeg As Integer = 0 To intNoOfLegs - 1
                     If Not arrMWTokensTemp(intCnt)(intLeg) Is Nothing Then
                         objStringBuilder.Append(GetTokenInfo(arrMWTokensTemp(intCnt)(intLeg)))
-                        ' intLeg only runs to intNoOfLegs - 1, so this test always passes and
-                        ' every non-null leg, the last included, is followed by "|".
-                        If Not intLeg = intNoOfLegs Then objStringBuilder.Append("|")
+                        ' Every non-null leg except the last leg is followed by "|".
+                        If Not intLeg = intNoOfLegs - 1 Then objStringBuilder.Append("|")
                     End If
                 Next
                 objStringBuilder.Append("~")

@@ -171,8 +171,8 @@ Partial Public Class frmOFSBulkOrderModificationBook
     End Function
 
     ''' <summary>
-    ''' Trade-record version of filterPopulate, reading trade field positions. Unlike
-    ''' filterPopulate, an exception returns whatever the flag held, not False.
+    ''' Trade-record version of filterPopulate, reading trade field positions. Like
+    ''' filterPopulate, an exception returns False.
     ''' </summary>
     Private Function matchRecordSeries(ByVal record As RecordHelper) As Boolean
 
@@ -283,13 +283,14 @@ Partial Public Class frmOFSBulkOrderModificationBook
             End If
             If Not isNotFilterMatched Then
                 ' A record that failed any filter is decided here by the router's token check
-                ' alone. If CInt throws, the Catch leaves the flag as it stood and that value is
-                ' returned, so the result depends on how far the checks got.
+                ' alone. If CInt throws, the Catch returns False.
                 isNotFilterMatched = Router.TokenApplicableForFilter(CInt(iExchangeID), CInt(iMarketId), CInt(iInstrumentId))
             End If
             Return isNotFilterMatched
 
         Catch ex As Exception
+            Logger.WriteLog("Error in matchRecordSeries : " + ex.Message)
+            Return False
         End Try
 
         Return isNotFilterMatched
@@ -448,7 +449,7 @@ Partial Public Class frmOFSBulkOrderModificationBook
                             Recordcount.Text = "Records : " + CStr(CType(Me.FillHere, FasTradeListview.VirtualObjectListView).GetItemCount())
                             Rupees.Text = "Amount (Rs.) : " + CStr(totalBuyValue)
                         Catch ex As Exception
-
+                            Logger.WriteLog("Error in checkAndAddRecords total update : " + ex.Message)
                         End Try
                         ' This runs even when the block above fails, because its Catch swallows
                         ' the error. BeginUpdate and SuspendLayout therefore always get their
@@ -479,6 +480,7 @@ Partial Public Class frmOFSBulkOrderModificationBook
                 End If
             End SyncLock
         Catch ex As Exception
+            Logger.WriteLog("Error in checkAndAddRecords : " + ex.Message)
         End Try
     End Sub
 

@@ -273,7 +273,8 @@ Partial Public Class frmOFSBulkOrderModificationBook
                                         End If
                                     End If
                                 Catch ex As Exception
-
+                                    Logger.WriteLog("Exception updating modified order:" & ex.Message)
+                                    Logger.WriteLog("Exception updating modified order:" & ex.StackTrace)
                                 End Try
 
                             End If
@@ -412,16 +413,15 @@ Partial Public Class frmOFSBulkOrderModificationBook
                                                     End If
 
                                                     ' The traded value is reduced by the order-quantity
-                                                    ' field. A negative result is replaced by that
-                                                    ' field's own value. E.g. 500 - 100 = 400; 50 - 100
-                                                    ' gives 100. CInt rounds a fractional total before
-                                                    ' the subtraction.
+                                                    ' field and floored at 0. E.g. 500 - 100 = 400;
+                                                    ' 50 - 100 gives 0. A fractional total is kept
+                                                    ' through the subtraction.
                                                     If str32.Trim.Length > 0 AndAlso IsNumeric(str32) AndAlso strTempTestQty.Trim.Length > 0 AndAlso IsNumeric(strTempTestQty) Then
-                                                        str32 = CStr(CInt(str32) - CInt(strTempTestQty))
+                                                        str32 = CStr(CDec(str32) - CDec(strTempTestQty))
                                                         If CDbl(str32) > 0 Then
                                                             dblTotalTradedValue = CDec(str32)
                                                         ElseIf CDbl(str32) < 0 Then
-                                                            dblTotalTradedValue = CDec(strTempTestQty)
+                                                            dblTotalTradedValue = 0
                                                         Else
                                                             dblTotalTradedValue = 0
                                                         End If
@@ -470,10 +470,10 @@ Partial Public Class frmOFSBulkOrderModificationBook
                                                         End If
                                                     End If
 
-                                                    ' Unlike the partial-fill path, a negative result
+                                                    ' As in the partial-fill path, a negative result
                                                     ' here becomes 0.
                                                     If str32.Trim.Length > 0 AndAlso IsNumeric(str32) AndAlso strTempTestQty.Trim.Length > 0 AndAlso IsNumeric(strTempTestQty) Then
-                                                        str32 = CStr(CInt(str32) - CInt(strTempTestQty))
+                                                        str32 = CStr(CDec(str32) - CDec(strTempTestQty))
                                                         If CDbl(str32) > 0 Then
                                                             dblTotalTradedValue = CDec(str32)
                                                         Else
@@ -592,6 +592,8 @@ Partial Public Class frmOFSBulkOrderModificationBook
                         End If
 
                     Catch ex As Exception
+                        Logger.WriteLog("Exception applying order confirmation:" & ex.Message)
+                        Logger.WriteLog("Exception applying order confirmation:" & ex.StackTrace)
                     End Try
                 End If
             End SyncLock

@@ -405,12 +405,12 @@ Partial Public Class frmOFSBulkOrderModificationBook
                             For Each objitem As ListViewItem In lstOfSelectedItemOnOB
                                 If CancelAlgoOrdersBulkOnOrderBookModifyCancel(objitem.SubItems(intStrategyId).Text.Trim, objitem.SubItems(intExgSegment).Text.Trim) Then
                                     If Not CancelAlgoOrderOnOrderBookBulkModifyCancelOrder(objitem.SubItems(intOrderId).Text.Trim, objitem.SubItems(intExg).Text.Trim) Then
-                                        strOrderIdsFromOB = strOrderIdsFromOB & objitem.SubItems(intExg).Text.Trim & STR_PIPE
+                                        strOrderIdsFromOB = strOrderIdsFromOB & objitem.SubItems(intOrderId).Text.Trim & STR_PIPE
                                     Else
                                         blnIsCancelOrderFromOrderEntry = True
                                     End If
                                 Else
-                                    strOrderIdsFromOB = strOrderIdsFromOB & objitem.SubItems(intExg).Text.Trim & STR_PIPE
+                                    strOrderIdsFromOB = strOrderIdsFromOB & objitem.SubItems(intOrderId).Text.Trim & STR_PIPE
                                 End If
                             Next
                         Else
@@ -449,9 +449,9 @@ Partial Public Class frmOFSBulkOrderModificationBook
                     strOrderCancelOutput = MProcessQueue(DTC_ORDER_MODIFICATION, strDTCKeys, strDTCValues, False, Nothing, False, OBJ_RESOURCES.EMPTY_STR)
                 End If
 
-                ' When any row went over the algo link, the server reply is not parsed here, even
-                ' if a leftover request was sent above.
-                If Not blnIsCancelOrderFromOrderEntry Then
+                ' When any row went over the algo link, the server reply is parsed here only if a
+                ' leftover request was sent above.
+                If Not blnIsCancelOrderFromOrderEntry OrElse strOrderCancelOutput IsNot Nothing Then
                     Dim objPass As New RecordHelper(strOrderCancelOutput)
                     Dim strStatusFlag As String = objPass.getField(0, 0)
                     If (strStatusFlag = SUCCESS_FLAG) Then

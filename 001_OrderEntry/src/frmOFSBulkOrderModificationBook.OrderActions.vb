@@ -74,6 +74,7 @@ Partial Public Class frmOFSBulkOrderModificationBook
                     Dim oeIdValueArray(oeIds + 4) As String
                     Dim counter As Short = 0
                     Dim sOeIds As New StringBuilder
+                    Dim blnRequestSent As Boolean = False
                     ' Anything other than cancelling negotiated orders takes this path. Negotiated
                     ' orders go to the Else branch.
                     If (CType(cmbModifyType, ComboBox).Text.Trim().ToUpper() <> ScreenMessage.CANCEL_NEGO_ORDERS.Trim().ToUpper()) Then
@@ -163,6 +164,7 @@ Partial Public Class frmOFSBulkOrderModificationBook
                             ' This is set so the step below is skipped, because strOeIdValue is
                             ' still empty after the chunked send.
                             isfromSearchControl = True
+                            blnRequestSent = True
                         End If
 
                         ' This sends whenever ids were collected. When nothing was collected
@@ -187,6 +189,7 @@ Partial Public Class frmOFSBulkOrderModificationBook
                             Else
                                 strRemoveOrderResponse = general.SendRequestToServer(Constants.Orders.SERVLET_NAME_DELETE_ORDER, oeIdKeyArray, oeIdValueArray, False, Nothing, False, Constants.General.EMPTY_STRING)
                             End If
+                            blnRequestSent = True
 
                         End If
                     Else
@@ -198,15 +201,18 @@ Partial Public Class frmOFSBulkOrderModificationBook
                         ' The negotiated cancel is sent a second time through the form's own
                         ' sender with the bulk flag. Only the first reply is kept.
                         SendRequestToServer(Constants.NegotiatedOrder.CANCEL_NEG_SERVLET_NAME, arrStrCancelOrder, arrStrCancelOrderValues, CBool(ConstantsBase.CancelNegotiateAllOrderFlag), Constants.General.EMPTY_STRING, Constants.General.EMPTY_STRING)
+                        blnRequestSent = True
                     End If
-                    If (BackOfficeConnected) Then
-                        ' The broadcast is shown only when a back-office connection exists, and it
-                        ' is appended with the current time.
+                    If (BackOfficeConnected AndAlso blnRequestSent) Then
+                        ' The broadcast is shown only when a request was sent and a back-office
+                        ' connection exists, and it is appended with the current time.
                         _objBackOfficeConnection.OrderSentShowBroadCastMsg(ScreenMessage.ALL_ORDERS_CANCEL & System.DateTime.Now.ToString(), Constants.General.EMPTY_STRING)
                     End If
                 End If
             End If
         Catch ex As Exception
+            Logger.WriteLog("Error while cancelling all orders, " & ex.Message)
+            ShowMessage(Me, ex.Message, ApplicationName, Me.Text, MessageBoxIcon.Error)
         End Try
         ' This always runs after the Try, since the Catch does not rethrow.
         MultiSelect(True)
@@ -308,7 +314,7 @@ Partial Public Class frmOFSBulkOrderModificationBook
                     strBuilder.Append(mStrOrdTc)
                     strBuilder.Append(mStrOrdUserID)
                     strBuilder.Append(mStrOrdOid)
-                    strBuilder.Append(IIf(objOrderList.GetItemAt(intCount, intstrGridRecordIndex), Constants.General.OK, strSingleorderId) & mStrOrdEndOrder)
+                    strBuilder.Append(IIf(String.IsNullOrEmpty(objOrderList.GetItemAt(intCount, intstrGridRecordIndex)), Constants.General.OK, objOrderList.GetItemAt(intCount, intstrGridRecordIndex)) & mStrOrdEndOrder)
                     strBuilder.Append(mStrOrdEndOrderSetHdr)
                     strBuilder.Append(ServerProxy.UserId & Constants.OrderBean.f_FieldDelimiter) 'user_id
                     strBuilder.Append(mStrOrdOeIdHdr)

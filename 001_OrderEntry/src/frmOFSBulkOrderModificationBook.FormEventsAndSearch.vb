@@ -238,6 +238,7 @@ longExpiryDate As String, ByVal strSearchValue As String, Optional ByVal searchB
         arrSearchDataTypes(3) = MKT_OFS_VALUE
         arrSearchDataTypes(4) = Series
         arrSearchDataTypes(5) = productType
+        arrSearchDataTypes(6) = OptionType
         ' The strike price slot is filled only for a real price. The unsolicited-trade and all
         ' markers leave it cleared.
         If StrikePrice IsNot Nothing AndAlso StrikePrice <> gstrUnSolicitedTrade AndAlso StrikePrice <> gstrAll Then
@@ -254,7 +255,7 @@ longExpiryDate As String, ByVal strSearchValue As String, Optional ByVal searchB
                 End If
             End If
         Else
-            If arrSearchDataTypes(8) IsNot Nothing Then
+            If arrSearchDataTypes(8) IsNot Nothing AndAlso arrSearchDataTypes(8).Length > 0 Then
                 If arrSearchDataTypes(8).Length = 0 Then
                     arrSearchDataTypes(8) = AccountString
                 End If

@@ -277,8 +277,21 @@ Partial Public Class frmOFSBulkOrderModificationBook
                 If SplittedResult(0) <> Constants.General.SUCCESS_FLAG Then
                     ShowNotification(Me, SplittedResult(1).ToString(), g_ntfDefaultType, Text, MessageBoxIcon.Exclamation)
                 Else
-                    OrderListView().DecrementRecordCount()
-                    OrderListView().RemoveObjectAt(CType(OrderListView, System.Windows.Forms.ListView).SelectedIndices(0))
+                    Dim lstIndices As New System.Collections.Generic.List(Of Integer)
+                    If Me.OrderListView().CheckBoxes Then
+                        For Each intIndex As Integer In CType(OrderListView, System.Windows.Forms.ListView).CheckedIndices
+                            lstIndices.Add(intIndex)
+                        Next
+                    Else
+                        For Each intIndex As Integer In CType(OrderListView, System.Windows.Forms.ListView).SelectedIndices
+                            lstIndices.Add(intIndex)
+                        Next
+                    End If
+                    lstIndices.Sort()
+                    For intPos As Integer = lstIndices.Count - 1 To 0 Step -1
+                        OrderListView().DecrementRecordCount()
+                        OrderListView().RemoveObjectAt(lstIndices(intPos))
+                    Next
                 End If
             Catch ex As Exception
                 Logger.WriteLog("Exception in CancelOrder : " & ex.Message)
@@ -289,6 +302,8 @@ Partial Public Class frmOFSBulkOrderModificationBook
 
             Me.Cursor = Cursors.Default
 
+        Else
+            Me.Cursor = Cursors.Default
         End If
 
     End Sub
@@ -309,6 +324,7 @@ Partial Public Class frmOFSBulkOrderModificationBook
         Me.Cursor = Cursors.WaitCursor
 
         If ShowNotification(Me, Constants.OrderConstants.CANCEL_ENTIRE_LIST, g_ntfDefaultType, Text, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Asterisk) <> System.Windows.Forms.DialogResult.Yes Then
+            Me.Cursor = Cursors.Default
             Exit Sub
         End If
 
@@ -396,8 +412,8 @@ Partial Public Class frmOFSBulkOrderModificationBook
                 If OrderListView().SelectedItems.Count = 0 Then
                     OrderListView().SetFocusNSelection(0, True)
                 Else
-                    ' A one-row list is never cancelled from here. Only focus is set.
-                    If OrderListView.GetItemCount > 1 Then
+                    ' The selected order is cancelled and focus is set again.
+                    If OrderListView.GetItemCount > 0 Then
                         CancelOrder(False)
                     End If
                     Me.OrderListView.Focus()
@@ -422,8 +438,8 @@ Partial Public Class frmOFSBulkOrderModificationBook
                 If OrderListView().SelectedItems.Count = 0 Then
                     OrderListView().SetFocusNSelection(0, True)
                 Else
-                    ' A one-row list is never edited from here.
-                    If OrderListView.GetItemCount > 1 Then
+                    ' The selected order is edited.
+                    If OrderListView.GetItemCount > 0 Then
                         EditOrder(False)
                     End If
                 End If

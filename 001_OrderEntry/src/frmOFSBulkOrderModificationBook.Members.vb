@@ -438,12 +438,12 @@ Partial Class frmOFSBulkOrderModificationBook
         RefreshOrderBookTotals()
     End Sub
 
-    ''' <summary>The order numbers of the selected rows (or of every row), separated by pipes.</summary>
+    ''' <summary>The order numbers of the selected rows (the checked rows where the list shows check boxes) or of every row, separated by pipes.</summary>
     Private Function getSelectedOrdersIds(ByVal pblnAll As Boolean) As String
         Return String.Join(STR_PIPE, OrderNumbers(pblnAll))
     End Function
 
-    ''' <summary>The order numbers of the selected rows (or of every row), separated by commas.</summary>
+    ''' <summary>The order numbers of the selected rows (the checked rows where the list shows check boxes) or of every row, separated by commas.</summary>
     Private Function GetAllOrderIdAsCSV(ByVal pblnAll As Boolean) As String
         Return String.Join(",", OrderNumbers(pblnAll))
     End Function
@@ -456,7 +456,7 @@ Partial Class frmOFSBulkOrderModificationBook
                 lobjNumbers.Add(lobjList.GetItemAt(lintRow, srtIndice_OrderNumber).Trim)
             Next
         Else
-            For Each lintRow As Integer In lobjList.SelectedIndices
+            For Each lintRow As Integer In If(lobjList.CheckBoxes, CType(lobjList.CheckedIndices, IEnumerable), lobjList.SelectedIndices)
                 lobjNumbers.Add(lobjList.GetItemAt(lintRow, srtIndice_OrderNumber).Trim)
             Next
         End If

@@ -746,6 +746,7 @@ Partial Public Class frmOFSBulkOrderModificationBook
                 Me.Cursor = Cursors.Default
             End If
         Catch objException As Exception
+            Logger.WriteLog(objException.Message)
         End Try
     End Sub
 
@@ -754,14 +755,14 @@ Partial Public Class frmOFSBulkOrderModificationBook
         ' Empty results are ignored and leave the handler attached.
         If pstrRecord IsNot Nothing AndAlso pstrRecord.Trim.Length > 0 Then
             mblnAllowtradetorefresh = False
-            RemoveHandler Inp_bObj.ReturnZALROROData, AddressOf ThreadProcOrder
+            RemoveHandler Inp_bObj.ReturnZALROROData, AddressOf ThreadProcTrade
             'For Performance:This is called since process date of the form was lost once the tab was closed and opened again
             FillAfterLoad(pstrRecord)
             Me.Cursor = Cursors.Default
         End If
 
         Try
-            If pobjThread Is Nothing Then pobjThread.Abort()
+            If pobjThread IsNot Nothing Then pobjThread.Abort()
         Catch objException As Exception
         End Try
     End Sub

@@ -43,7 +43,7 @@ Partial Public Class frmOptionAid
         If rbtnBtn.Checked Then
             SetEditMode(True)
         Else
-            SetEditMode(True)
+            SetEditMode(False)
         End If
 
         ' Manual mode is decided by the selected tab's text being equal to the editable-values
@@ -268,15 +268,15 @@ Partial Public Class frmOptionAid
             ' on empty or non-numeric text, and the outer Catch then skips the rest of this tick,
             ' including the bid, ask and last-trade capture.
             If rbEquity.Checked Then
-                txtSpotPrice.Value = CDbl(txtStrikePriceHead.Text.ToString())
+                txtSpotPrice.Value = CDbl(lblEquitySpotPrice.Text.ToString())
                 txtUserSpotPrice.Value = txtSpotPrice.Value
             Else
-                txtSpotPrice.Value = CDbl(lblEquitySpotPrice.Text.ToString())
+                txtSpotPrice.Value = CDbl(txtStrikePriceHead.Text.ToString())
                 txtUserSpotPrice.Value = txtSpotPrice.Value
             End If
 
             If Not String.IsNullOrEmpty(CurrentTokenString) Then
-                If CurrentTokenString.Contains(strToken) Then
+                If CurrentTokenString = strToken Then
                     If Not objScripDetails.BuyRateL.ToString() = StringResources.EmptyText() Then
                         ' The bid goes into the "call" value and the ask into the "put" value.
                         ' Both are prices of the one selected contract and are later fed to
@@ -358,15 +358,15 @@ Partial Public Class frmOptionAid
 
 
             If rbEquity.Checked Then
-                txtSpotPrice.Value = CDbl(txtStrikePriceHead.Text.ToString())
+                txtSpotPrice.Value = CDbl(lblEquitySpotPrice.Text.ToString())
                 txtUserSpotPrice.Value = txtSpotPrice.Value
             Else
-                txtSpotPrice.Value = CDbl(lblEquitySpotPrice.Text.ToString())
+                txtSpotPrice.Value = CDbl(txtStrikePriceHead.Text.ToString())
                 txtUserSpotPrice.Value = txtSpotPrice.Value
             End If
 
             If Not String.IsNullOrEmpty(CurrentTokenString) Then
-                If CurrentTokenString.Contains(strToken) Then
+                If CurrentTokenString = strToken Then
                     If Not strValues(16).ToString() = StringResources.EmptyText() Then
                         mdblActualCallValue = CDbl(strValues(16).ToString())
                     End If
@@ -583,7 +583,9 @@ Partial Public Class frmOptionAid
     End Sub
 
     Private Sub trkSpotPrice_ValueChanged(ByVal sender As Object, ByVal e As EventArgs)
-        txtSpotPrice.Value = trkSpotPrice.Value
+        If Convert.ToInt32(txtSpotPrice.Value) <> trkSpotPrice.Value Then
+            txtSpotPrice.Value = trkSpotPrice.Value
+        End If
     End Sub
 
 
@@ -592,7 +594,9 @@ Partial Public Class frmOptionAid
     End Sub
 
     Private Sub trkImpliedVolatility_ValueChanged(ByVal sender As Object, ByVal e As EventArgs)
-        txtImpliedVolatility.Value = trkImpliedVolatility.Value
+        If Convert.ToInt32(Convert.ToDecimal(txtImpliedVolatility.Value)) <> trkImpliedVolatility.Value Then
+            txtImpliedVolatility.Value = trkImpliedVolatility.Value
+        End If
     End Sub
 
 

@@ -161,7 +161,7 @@ Partial Public Class frmOptionAid
     End Sub
     Private Sub RadioButton11_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If RadioButton11.Checked Then
-            LockSourceControls(True)
+            LockSourceControls(False)
             IsManualChecked = False
         Else
             LockSourceControls(True)
@@ -421,6 +421,8 @@ Partial Public Class frmOptionAid
             End If
 
         Catch ex As Exception
+            Logger.WriteLog("Error in calculating virtual price." & ex.Message)
+            Logger.WriteLog("Error in calculating virtual price." & ex.StackTrace)
         End Try
     End Sub
     Private Sub lnkLastPrice_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
@@ -442,21 +444,21 @@ Partial Public Class frmOptionAid
         arrValues(0) = symbol.Trim()
         Dim strResponse As String = SendRequest("", arrKeys, arrValues, False, Nothing, False, EMPTY_STRING)
         Dim pRecord As New RecordHelper(strResponse)
-        ' The first field is read as a number. Above zero, it is shown as an error with field 1 as
-        ' the message. Otherwise it becomes TextBox2's value.
+        ' The first field is read as a status code. Above zero, it is shown as an error with field
+        ' 1 as the message. Otherwise field 1 becomes TextBox2's value.
         If CInt(pRecord.getField(0, 0)) > 0 Then
             MyMessage.Show(pRecord.getField(0, 1), AppTitle, Text, CustomDialogIcons.Error)
         Else
-            TextBox2.Value = CDec(pRecord.getField(0, 0))
+            TextBox2.Value = CDec(pRecord.getField(0, 1))
         End If
     End Sub
     Private Sub SetLabelValue(ByRef lblValue As Label, ByVal value As Decimal)
         Try
             If Not String.IsNullOrWhiteSpace(lblValue.Text) AndAlso IsNumeric(lblValue.Text) Then
                 If CDec(lblValue.Text) > value Then
-                    lblValue.ForeColor = Color.White
+                    lblValue.ForeColor = Color.Red
                 ElseIf CDec(lblValue.Text) < value Then
-                    lblValue.ForeColor = Color.White
+                    lblValue.ForeColor = Color.Green
                 End If
             End If
             ' The text is only reassigned when it differs from the value's string form.
@@ -496,6 +498,11 @@ Partial Public Class frmOptionAid
                 reason = "New Lowest Spot Price for the Underlying is Negative Or Zero"
             ElseIf nupLTPnewHighestspot.Value <= 0 Then
                 reason = "New Highest Spot Price for the Underlying is Negative Or Zero"
+            End If
+
+            If reason <> EMPTY_STRING Then
+                MsgBox("Opertion not Allowed as Reason : " + reason)
+                Exit Sub
             End If
 
             Try
@@ -582,8 +589,12 @@ Partial Public Class frmOptionAid
                 End Try
                 SetLTP(arrcompareprob, arrprobnext, arrputcompareprob, arrputprobnext, arrcallcompareprob, arrcalloptionprob)
             Catch ex As Exception
+                Logger.WriteLog("Error in calculating virtual price." & ex.Message)
+                Logger.WriteLog("Error in calculating virtual price." & ex.StackTrace)
             End Try
         Catch ex As Exception
+            Logger.WriteLog("Error in calculating virtual price." & ex.Message)
+            Logger.WriteLog("Error in calculating virtual price." & ex.StackTrace)
         End Try
     End Sub
 
@@ -613,9 +624,9 @@ Partial Public Class frmOptionAid
             ' Catch then skips every later assignment, including the band below.
             nupVolPercentageLTP.Value = impvol
 
-            ' The half-width of this band is spot × implied volatility % × TimeToExpiry as entered
-            ' in TextBox3.
-            Dim slsedge As Double = (nupSpotLTP.Value * (impvol / 100)) * pCalc.TimeToExpiry
+            ' The half-width of this band is spot × implied volatility % × √(TimeToExpiry / 365),
+            ' with the days as entered in TextBox3.
+            Dim slsedge As Double = (nupSpotLTP.Value * (impvol / 100)) * Math.Sqrt(pCalc.TimeToExpiry / 365)
 
             nupLTPnewlowestSpot.Value = nupSpotLTP.Value - slsedge
             nupLTPnewHighestspot.Value = nupSpotLTP.Value + slsedge

@@ -154,6 +154,25 @@ Public Class adminTests
         Assert.Contains("DEMO", File.ReadAllLines(lstrBook)(0))
     End Sub
 
+    ' The ribbon's export to Excel with no window open in the main window finds no list: nothing is
+    ' exported and nothing fails.
+    <Fact>
+    Public Sub TheExportToExcelWithNoWindowOpenExportsNothing()
+        Dim lblnWindowOpen As Boolean = True
+        Using New ProgramRun.StandInSetup()
+            Dim lobjPlayer As New Player(
+                Function(m)
+                    lblnWindowOpen = m.ActiveMdiChild IsNot Nothing
+                    Return True
+                End Function,
+                ProgramRun.Menu("Export2Xls"))
+            ProgramRun.LogIn("DEMO", "demo123", False, AddressOf lobjPlayer.Tick)
+            If lobjPlayer.Failure IsNot Nothing Then Throw lobjPlayer.Failure
+            Assert.Empty(lobjPlayer.Messages)
+        End Using
+        Assert.False(lblnWindowOpen)
+    End Sub
+
     ' A user's account at a depository or a bank, saved through its window, is read back from the
     ' server by the window's "get account number" button.
     <Theory>

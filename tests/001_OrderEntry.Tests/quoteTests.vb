@@ -44,4 +44,29 @@ Public Class quoteTests
         Assert.Equal("35001^2^2", lstrQuote)
     End Sub
 
+    ' A watch with a ZALVITRO equity scrip that the masters don't hold, its row chosen and the
+    ' watch's Price: no chart opens, and the watch goes on.
+    <Fact>
+    Public Sub ThePriceOfAScripTheMastersDontHoldOpensNoChart()
+        Dim lobjUser As New ProgramRun.User()
+        Dim lobjWatch As frmMultiLegMW_1 = Nothing
+        lobjUser.Add("the watch", Function(m)
+                                      Dim lintId As Integer = mwTests.MakeWatch("Equity", False)
+                                      Dim lobjValues As New List(Of String) From {"1", lintId.ToString(), Constants.General.MKT_EQUITY_VALUE, Constants.General.EX_ZALVITRO_VALUE, "999", "NONE", "", "", "", "", "", "0", "0", "", ""}
+                                      modMDI.GetDataFromServer(Constants.MarketwatchConstants.URL_ADD_ARBITRAGE_MARKET_WATCH_TOKENS, lobjValues.Select(Function(v, i) "p" & i).ToArray(), lobjValues.ToArray())
+                                      lobjWatch = New frmMultiLegMW_1() With {.MarketWatchId = lintId, .MdiParent = m}
+                                      lobjWatch.Show()
+                                      lobjWatch.LoadMultiLegMW(lintId)
+                                      Return True
+                                  End Function)
+        lobjUser.Add("the watch's row", Function(m) lobjWatch.ctlMarketWatch.GetKeys(0, 0) = "999^1^1")
+        lobjUser.Add("the row chosen and the watch's Price", Function(m)
+                                                                 lobjWatch.ctlMarketWatch.OnItemClicked(0, 1)
+                                                                 lobjWatch.MarketWatchMenuPrice.PerformClick()
+                                                                 Return True
+                                                             End Function)
+        lobjUser.Add("the watch still open", Function(m) lobjWatch.Visible AndAlso ProgramRun.Open(Of frmZALVITROCharts)() Is Nothing)
+        lobjUser.Run()
+    End Sub
+
 End Class

@@ -88,10 +88,9 @@ Public Class frmListStocksLoosingMomentum
     Private Sub frmGuideListStocksLoosingMomentum_load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' This replaces the ScreenId of "5" set in the designer.
         Me.ctlInheritedList.ScreenId = ScreenConstants.SCREEN_LIST_MOSTACTIVEBYVALUE
-        Me.FillListView()
-        ' FillListView has already sent the first request by this point, so this default of 15
-        ' only applies from the next Find.
+        ' The default of 15 is selected before FillListView sends the first request.
         CboTop.SelectedIndex = CboTop.FindString("15")
+        Me.FillListView()
         큕.퀭.큕(Me, pnlSearch, "Stocks/Securities/Must Sell", 3, ctlInheritedList, dockmanger)
     End Sub
 

@@ -173,6 +173,47 @@ Public Class adminTests
         Assert.False(lblnWindowOpen)
     End Sub
 
+    ' A range refused by the maintenance window's own check (its start above its end) with user id
+    ' 999 typed, then corrected, with the id corrected to 1001: the range is saved for user 1001.
+    <Fact>
+    Public Sub AnIPAddressRangeIsSavedForTheUserIdTypedLast()
+        Dim lobjListed As List(Of String) = Nothing
+        Using New ProgramRun.StandInSetup()
+            Dim Save As Func(Of String, String, Func(Of frmMDI, Boolean)) =
+                Function(pstrLast, pstrUser) Function(m)
+                                                 Dim lfrmMaintain As frmMaintainIPAddress = ProgramRun.Open(Of frmMaintainIPAddress)()
+                                                 If lfrmMaintain Is Nothing Then Return False
+                                                 Dim lstrBoxes As String() = {"txtIP11", "txtIP12", "txtIP13", "txtIP14", "txtIP21", "txtIP22", "txtIP23", "txtIP24", "txtUser"}
+                                                 Dim lstrValues As String() = {"10", "1", "1", "5", "10", "1", "1", pstrLast, pstrUser}
+                                                 For lintBox As Integer = 0 To lstrBoxes.Length - 1
+                                                     Field(Of TextBox)(lfrmMaintain, lstrBoxes(lintBox)).Text = lstrValues(lintBox)
+                                                 Next
+                                                 Field(Of Button)(lfrmMaintain, "cmdSave").PerformClick()
+                                                 Return True
+                                             End Function
+            Dim lobjPlayer As New Player(
+                ProgramRun.Menu("mntUserIpAddress_Click"),
+                Function(m)
+                    Dim lfrmList As frmListIPAddress = ProgramRun.Open(Of frmListIPAddress)()
+                    If lfrmList Is Nothing Then Return False
+                    lfrmList.cmdAdd.PerformClick()
+                    Return True
+                End Function,
+                Save("1", "999"),
+                Save("9", "1001"),
+                Function(m)
+                    If ProgramRun.Open(Of frmMaintainIPAddress)() IsNot Nothing Then Return False
+                    lobjListed = Rows(ProgramRun.Open(Of frmListIPAddress)().ctlInheritedList)
+                    Return True
+                End Function)
+            ProgramRun.LogIn("DEMO", "demo123", False, AddressOf lobjPlayer.Tick)
+            If lobjPlayer.Failure IsNot Nothing Then Throw lobjPlayer.Failure
+            Assert.Equal(2, lobjPlayer.Messages.Count)
+            Assert.Contains("Beginning of address cannot be higher", lobjPlayer.Messages(0))
+        End Using
+        Assert.Contains(vbTab & "1001" & vbTab & "10.1.1.5" & vbTab & "10.1.1.9", Assert.Single(lobjListed))
+    End Sub
+
     ' A user's account at a depository or a bank, saved through its window, is read back from the
     ' server by the window's "get account number" button.
     <Theory>

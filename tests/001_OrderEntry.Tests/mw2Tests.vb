@@ -213,6 +213,32 @@ Public Class mw2Tests
         Assert.Equal({"Spreads", "^2^2", "1"}, {lobjSaved.getField(1, 2), lobjSaved.getField(1, 12), lobjSaved.getField(1, 16)})
     End Sub
 
+    ' A watch deleted on the server meanwhile (as from another login) and then closed: the
+    ' maintenance window that its close opens shows the server's refusal (the user, who waits for
+    ' it half a minute, then closes the window).
+    <Fact>
+    Public Sub AWatchGoneFromTheServerOpensItsMaintenanceWindowWithTheServersRefusal()
+        Dim lobjWatch As frmMultiLegMW_1 = Nothing
+        Dim lobjClock As Diagnostics.Stopwatch = Nothing
+        Dim lblnOpened As Boolean
+        Dim lobjUser As New ProgramRun.User()
+        lobjUser.Add("the watch deleted on the server and closed", Function(m)
+                                                                        lobjWatch = OpenWatch(m, mwTests.MakeWatch("Futures"))
+                                                                        ProgramRun.Post(Constants.MarketwatchConstants.URL_DELETE_MARKET_WATCH, Constants.MarketWatchBean.f_Id, lobjWatch.MarketWatchId.ToString())
+                                                                        m.BeginInvoke(New MethodInvoker(AddressOf lobjWatch.Close))
+                                                                        lobjClock = Diagnostics.Stopwatch.StartNew()
+                                                                        Return True
+                                                                    End Function)
+        lobjUser.Add("the maintenance window answered", Function(m)
+                                                            Dim lobjWindow As frmMaintainArbritrageMarketWatch = ProgramRun.Open(Of frmMaintainArbritrageMarketWatch)()
+                                                            lblnOpened = lblnOpened OrElse lobjWindow IsNot Nothing OrElse lobjUser.Messages.Count > 0
+                                                            If lobjWindow IsNot Nothing AndAlso lobjClock.Elapsed.TotalSeconds > 30 Then lobjWindow.Close()
+                                                            Return lblnOpened AndAlso lobjWindow Is Nothing
+                                                        End Function)
+        Dim lobjMessages As List(Of String) = lobjUser.Run()
+        Assert.Contains(lobjMessages, Function(t) t.Contains("No market watch " & lobjWatch.MarketWatchId))
+    End Sub
+
     ' The menu's Buy on the chosen row opens order entry, where an order typed is accepted with
     ' the server's number.
     <Fact>

@@ -173,6 +173,42 @@ Public Class settingsTests
         Assert.Equal({True, True}, lobjShown.ToArray())
     End Sub
 
+    ' The multicast settings (the connection settings' button in the user settings) refuse a port
+    ' that no socket can have, and say so, before anything is saved.
+    <Fact>
+    Public Sub TheMulticastSettingsRefuseAPortOutOfRange()
+        Dim lintStage, lintMessages As Integer
+        Using New ProgramRun.StandInSetup()
+            Dim lobjPlayer As New Player()
+            lobjPlayer.Answer = Function(f)
+                                    Dim lfrmSettings As frmUserSettings = TryCast(f, frmUserSettings)
+                                    Dim lfrmMulticast As frmMulticastSettings = TryCast(f, frmMulticastSettings)
+                                    If lfrmSettings IsNot Nothing AndAlso lintStage = 0 Then
+                                        lintStage = 1
+                                        lfrmSettings.BeginInvoke(New System.Action(Sub() GetType(ConnectionSettings).GetMethod("btnMulticastSettnings_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(lfrmSettings.txtConn, {lfrmSettings.txtConn.btnMulticastSettnings, EventArgs.Empty})))
+                                    ElseIf lfrmMulticast IsNot Nothing AndAlso lintStage = 1 Then
+                                        lfrmMulticast.ckbEQMulticast.Checked = True
+                                        lfrmMulticast.txtEQMulticastIP.Text = "239.1.1.1"
+                                        lfrmMulticast.txtEQMulticastPort.Text = "70000"
+                                        lfrmMulticast.txtClientListenIP.Text = "127.0.0.1"
+                                        lfrmMulticast.txtClientListenPort.Text = "9000"
+                                        lintStage = 2 : lintMessages = lobjPlayer.Messages.Count
+                                        lfrmMulticast.BeginInvoke(New System.Action(AddressOf lfrmMulticast.btnUpdate.PerformClick))
+                                    ElseIf lfrmMulticast IsNot Nothing AndAlso lintStage = 2 AndAlso lobjPlayer.Messages.Count > lintMessages Then
+                                        lintStage = 3
+                                        lfrmMulticast.BeginInvoke(New System.Action(AddressOf lfrmMulticast.btnCancel.PerformClick))
+                                    ElseIf lfrmSettings IsNot Nothing AndAlso lintStage = 3 Then
+                                        lintStage = 4
+                                        lfrmSettings.BeginInvoke(New System.Action(AddressOf lfrmSettings.butCancel.PerformClick))
+                                    End If
+                                    Return lfrmSettings IsNot Nothing OrElse lfrmMulticast IsNot Nothing
+                                End Function
+            lobjPlayer.Step("the user settings' multicast settings, tried and closed", ProgramRun.Menu("mntUserSettings_Click"))
+            lobjPlayer.Run()
+            Assert.Contains(MsgBoxConstants.EQ_Port_Invalid, lobjPlayer.Messages.Last())
+        End Using
+    End Sub
+
     ' The deposit list (the ribbon's user deposit, open as the setting of the deposit screens is on)
     ' lists from the server the deposit that the administration added for the account asked for.
     <Fact>

@@ -1,15 +1,16 @@
 #!/usr/bin/env python3
-"""Runs every built test assembly (tests/*.Tests/bin/Debug/net48/*.Tests.dll) under Mono with the xunit
-console runner's JSON reporter and counts the results from its event lines. Mono can hang while it
-unloads a test AppDomain that started timer threads, after all tests have reported: once every test
-collection has finished and the runner stays quiet, it is stopped. A test that starts and never
-reports (a crash) counts as failed. Mono's native graphics library can abort the runner now and then
-(a native crash report in its output, no exit): the runner is then stopped and the assembly run again
-(three runs at most). Each run starts with the runner's folder (the tests' start-up folder, where the
-programs write their files) as the package left it, and with a folder of its own as its home and
-temporary folder (HOME, TMPDIR): the file dialogs that tests answer open there, as Mono's file dialog
-keeps its last folder in the home, and that dialog can deadlock when Open is pressed while it still
-draws thumbnails of images in its folder. Prints "N passed, N failed"; exits 1 on any failure."""
+"""Runs every built test assembly (tests/*.Tests/bin/Debug/net48/*.Tests.dll) under Mono with the
+xunit console runner's JSON reporter and counts the results from its event lines. Mono can hang
+while it unloads a test AppDomain that started timer threads, after all tests have reported: once
+every test collection has finished and the runner stays quiet, it is stopped. A test that starts and
+never reports (a crash) counts as failed. Mono's native graphics library can abort the runner now
+and then (a native crash report, or a report of a corrupted heap, in its output, no exit): the
+runner is then stopped and the assembly run again (three runs at most). Each run starts with the
+runner's folder (the tests' start-up folder, where the programs write their files) as the package
+left it, and with a folder of its own as its home and temporary folder (HOME, TMPDIR): the file
+dialogs that tests answer open there, as Mono's file dialog keeps its last folder in the home, and
+that dialog can deadlock when Open is pressed while it still draws thumbnails of images in its
+folder. Prints "N passed, N failed"; exits 1 on any failure."""
 import glob, json, os, shutil, subprocess, sys, tempfile, time
 
 RUNNER = glob.glob(os.path.expanduser('~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe'))[0]
@@ -38,7 +39,7 @@ for dll in sorted(glob.glob('tests/*.Tests/bin/Debug/net48/*.Tests.dll')):
             text = open(out.name, errors='replace').read()
             done = text.count('"testCollectionStarting"') and \
                 text.count('"testCollectionStarting"') == text.count('"testCollectionFinished"')
-            crashed = 'Native Crash Reporting' in text
+            crashed = any(m in text for m in ('Native Crash Reporting', 'double free or corruption', 'corrupted double-linked list'))
             if ((done or crashed) and now - last > 15) or now - start > 900:
                 p.kill()
         p.wait()

@@ -354,9 +354,9 @@ Public Class frmOrdSettingsForScrips
                 End If
             End If
 
-            ' ValidateDQ returns text, and only the exact string "True" is accepted. Both fields
-            ' go through CLng.
-            If OrderEntry.CashOrderEntry.ValidateDQ(CLng(txtDefaultQty.Text), CLng(txtDefaultDQ.Text)) <> "True" Then
+            ' ValidateDQ returns text, and only the exact string "True" is accepted. It runs only
+            ' when a quantity is given, and both fields go through CLng.
+            If txtDefaultQty.Text.Trim.Length > 0 AndAlso OrderEntry.CashOrderEntry.ValidateDQ(CLng(txtDefaultQty.Text), CLng(txtDefaultDQ.Text)) <> "True" Then
                 MyMessage.Show(mstrDiscQtyGRTQty, DoMsg, Me.Text, CustomDialogIcons.Information)
 
                 Return False
@@ -867,7 +867,7 @@ Public Class frmOrdSettingsForScrips
             Dim iccheesi As Integer = CInt(GetContractDetails.GetExchangeId(cboExchange.Text))
             Dim iccheesia As Integer = CInt(GetContractDetails.GetMarketId(cboMarket.Text))
             Dim strChoices() As String
-            If Not mblnIsNSEFO OrElse mblnIsNSECD Then
+            If Not (mblnIsNSEFO OrElse mblnIsNSECD) Then
                 strChoices = gobjGetMarketWatchHistoryDetails.ScriptDetails.GetScriptCompanyName(CInt(gobjGetMarketWatchHistoryDetails.EMS.GetExchangeId(cboExchange.Text)), CInt(gobjGetMarketWatchHistoryDetails.EMS.GetMarketId(cboMarket.Text)), txtSymbol.Text.Trim())
             Else
                 strChoices = mobjInteractive.GetScriptCompanyName(CInt(gobjGetMarketWatchHistoryDetails.EMS.GetExchangeId(cboExchange.Text)), CInt(gobjGetMarketWatchHistoryDetails.EMS.GetMarketId(cboMarket.Text)), txtSymbol.Text.Trim())

@@ -182,7 +182,7 @@ Public Class frmOrdTrdSummary
     ''' The list is then reloaded using the control's values.
     ''' </summary>
     Private Sub ctlInheritedList_ColumnResizePositionComplete()
-        If ctxMain.LocalDBExchnageList = True OrElse ctxMain.LocalDBMarketList = True Then
+        If (ctxMain.LocalDBExchnageList = True OrElse ctxMain.LocalDBMarketList = True) AndAlso mobjScreenSQL IsNot Nothing Then
             mobjScreenSQL.ColumnSettingChanged()
         End If
         ListOrdTrdSummary(True)
@@ -244,8 +244,11 @@ Public Class frmOrdTrdSummary
                 mobjScreenSQL = New LocalDb.ScreenSQL(ctxMain.LoginDetails.UserId, Constants.ScreenConstants.SCREEN_ORDER_TRADE_SUMMARY, ctxMain.BackOfficeId, ctxMain.InstanceId)
                 AddHandler mobjScreenSQL.GetDatabaseConnection, AddressOf GetOpenDBTransactionConnection
             End If
-            ' The local path does not re-read the search control. Its filter comes from whatever
-            ' arrstrParam held after the last SetOrderTradesSummary.
+            ' The local path re-reads the search control only when asked. Otherwise its filter
+            ' comes from whatever arrstrParam held after the last SetOrderTradesSummary.
+            If pblnGetValuesFromControl Then
+                SetOrderTradesSummary()
+            End If
             Dim record = GetWhereClauseForZALRORO()
             mobjScreenSQL.ProcessHeaderData(record, Nothing)
             Dim lstrRecords As String = mobjScreenSQL.FullData
@@ -453,8 +456,8 @@ Public Class frmOrdTrdSummary
     End Sub
 
     ''' <summary>
-    ''' Find stays disabled until HTTP_ResponseReturned re-enables it. Exceptions here are
-    ''' swallowed.
+    ''' Find stays disabled until HTTP_ResponseReturned re-enables it, or until sending fails.
+    ''' Exceptions here are logged and shown, not raised.
     ''' </summary>
     Private Sub HTTP_GetData(ByVal strURL As String, ByVal arrstrDBParam() As String, ByVal arrstrParam() As String)
         Try
@@ -464,6 +467,9 @@ Public Class frmOrdTrdSummary
             Dim ddOnCallBack As Object = New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf HTTP_ResponseReturned)
             ctxMain.HTTP_GetData(strURL, arrstrDBParam, arrstrParam, False, ddOnCallBack, False, fn.[Empty])
         Catch ex As Exception
+            Infrastructure.Logger.WriteLog(fn.LogPrefix & ex.Message)
+            Me.cmdFind.Enabled = True
+            CommonDialog.MyMessage.Show(ex.Message, ctxMain.MessageFont, Me.Text, CommonDialog.CustomDialogIcons.Stop)
 
         End Try
     End Sub
@@ -501,21 +507,13 @@ Public Class frmOrdTrdSummary
                             lobjDelegate = System.Delegate.CreateDelegate(GetType(SetDelegatedMessage), Me, fn.SetMessageMethod)
                             If lobjDelegate IsNot Nothing Then
                                 Dim ssdm As SetDelegatedMessage = DirectCast(lobjDelegate, SetDelegatedMessage)
-                                Dim lobjResult As IAsyncResult = Me.BeginInvoke(ssdm, New Object() {objRecordHelper})
-                                While Not lobjResult.IsCompleted
-                                    Threading.Thread.Sleep(5) 'Wait for some time.
-                                End While
-                                Me.EndInvoke(lobjResult)
+                                ssdm.Invoke(objRecordHelper)
                             End If
                         Else
                             lobjDelegate = System.Delegate.CreateDelegate(GetType(SetDelegatedMessage), ctlInheritedList, fn.ListSetMessageMethod)
                             If lobjDelegate IsNot Nothing Then
                                 Dim ssdm As SetDelegatedMessage = DirectCast(lobjDelegate, SetDelegatedMessage)
-                                Dim lobjResult As IAsyncResult = ctlInheritedList.BeginInvoke(ssdm, New Object() {objRecordHelper})
-                                While Not lobjResult.IsCompleted
-                                    Threading.Thread.Sleep(5) 'Wait for some time.
-                                End While
-                                ctlInheritedList.EndInvoke(lobjResult)
+                                ssdm.Invoke(objRecordHelper)
                             End If
                         End If
                         SetStatusInfo()

@@ -408,7 +408,7 @@ Partial Public Class frmOrderExecutionSummary
             ElseIf lstrColumnHeaders(lintCounter).Trim.ToUpper.Contains(FOHeaders.HEADER_LIMIT_RATE) Then
                 lstrbMessage.Append(Constants.FIRST_LIMIT_STRING)
             Else
-                If lintLocation = -1 Then
+                If lintLocation = -1 OrElse pobjRecordHelper Is Nothing Then
                     lstrbMessage.Append(NULL_STRING)
                 Else
                     lstrbMessage.Append(pobjRecordHelper.getField(0, lintLocation))

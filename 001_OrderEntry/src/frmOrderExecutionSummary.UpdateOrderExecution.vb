@@ -18,6 +18,7 @@ Partial Public Class frmOrderExecutionSummary
     ''' levels, so a bad message leaves the list partly or wholly unchanged without raising.
     ''' </summary>
     Private Sub UpdateOrderExecution(ByVal EText As String, ByVal msSymbol As String, Optional ByVal sOriginalCommand As String = "", Optional ByVal oSplitRecord As RecordSplitter.RecordHelper = Nothing)
+        Dim bItemsChangedDetached As Boolean = False
         Try
             ' Every step below runs under this lock, so concurrent calls apply one after another.
             ' Row indices read in a call stay valid for the removes, inserts and writes that
@@ -28,13 +29,18 @@ Partial Public Class frmOrderExecutionSummary
                 Dim iRowHandle As Short
                 Dim bIsInsertNewRecord As Boolean
                 Dim bIsRecordFoundInNew As Boolean
+                Dim bIsUpdateInNew As Boolean
 
                 bIsInsertNewRecord = False
                 bIsRecordFoundInNew = False
+                bIsUpdateInNew = False
 
                 ' While the list is filtered, lvItems_ItemsChanged is detached for the whole
-                ' update. It is re-attached at the end only if the list is still filtered then.
-                If lvItems.Filtered Then RemoveHandler lvItems.ItemsChanged, New EventHandler(Of ItemsChangedEventArgs)(AddressOf lvItems_ItemsChanged)
+                ' update. It is re-attached when the update ends, however it ends.
+                If lvItems.Filtered Then
+                    RemoveHandler lvItems.ItemsChanged, New EventHandler(Of ItemsChangedEventArgs)(AddressOf lvItems_ItemsChanged)
+                    bItemsChangedDetached = True
+                End If
                 If oSplitRecord Is Nothing Then
                     Dim _RecordsMD As RecordSplitter.RecordHelper = New RecordSplitter.RecordHelper(EText)
                     ' Only messages whose first header field is not 1 and that hold at least five
@@ -174,9 +180,12 @@ Partial Public Class frmOrderExecutionSummary
                                                     Logger.WriteLog(fn.MsgReadRowError + ex.Message)
                                                 End Try
 
-                                                ' Removal shifts the rows below, so indices found
-                                                ' before this call no longer point at the same rows.
+                                                ' Removal shifts the rows below, so the remaining
+                                                ' indices above the removed row are moved up by one.
                                                 lvItems.RemoveObjectAt(iRowHandle)
+                                                For k As Integer = tempCounter + 1 To idxs.Length() - 1
+                                                    If idxs(k) > iRowHandle Then idxs(k) -= 1
+                                                Next
                                                 bIsInsertNewRecord = False
                                             Else
                                                 bIsInsertNewRecord = True
@@ -215,7 +224,9 @@ Partial Public Class frmOrderExecutionSummary
                                                 End Try
 
                                                 lvItems.RemoveObjectAt(iRowHandle)
+                                                bIsUpdateInNew = False
                                             Else
+                                                bIsUpdateInNew = True
                                             End If
                                         Else
                                             Logger.WriteLog(fn.MsgRowNotMatched & iRowHandle & fn.MsgOrderNo & sOrderNo)
@@ -232,6 +243,7 @@ Partial Public Class frmOrderExecutionSummary
                                             Exit Sub
                                         End If
 
+                                        Dim bIsRowWritten As Boolean = False
                                         lvItems.stopFlicker = True
                                         lvItems.SuspendLayout()
                                         lvItems.BeginUpdate()
@@ -257,6 +269,7 @@ Partial Public Class frmOrderExecutionSummary
                                             ' place. The total is then refreshed for that row with
                                             ' True.
                                             lvItems.SetModifiedValueToRecord(_RecordsMD, iRowHandle)
+                                            bIsRowWritten = True
                                             lvItems.RefreshRow(iRowHandle)
                                             If lvItems.GetItemCount() > 0 Then
                                                 ' Focus and selection are adjusted for the updated
@@ -264,11 +277,12 @@ Partial Public Class frmOrderExecutionSummary
                                                 lvItems.CheckSetNRemoveFocusNSelection(iRowHandle, lvItems.SelectedIndices())
                                             End If
                                         Catch ex As Exception
+                                            Logger.WriteLog(ex.Message + ex.StackTrace)
                                         End Try
                                         lvItems.EndUpdate()
                                         lvItems.ResumeLayout(True)
-                                        UpdateDummyTotal(iRowHandle, True)
-                                    ElseIf bIsRecordFoundInNew Then
+                                        If bIsRowWritten Then UpdateDummyTotal(iRowHandle, True)
+                                    ElseIf bIsUpdateInNew Then
                                         If lvItems.GetItemCountNew() = 0 _
                                         Then
                                             lvItems.SetMessage(_RecordsMD)
@@ -345,18 +359,19 @@ Partial Public Class frmOrderExecutionSummary
                                             ' is redrawn and no row is changed.
                                             lvItems.Refresh()
                                         End If
-                                    ElseIf bIsRecordFoundInNew Then
+                                    ElseIf bIsUpdateInNew Then
                                         If lvItems.GetItemCountNew() > 0 Then
                                             lvItems.SetModifiedValueToRecordNew(fn.StatusUpdated, iRowHandle, l_Status, False, True)
                                             If l_Time > -1 Then lvItems.SetModifiedValueToRecordNew(_RecordsMD.records(5)(l_Time).ToString, iRowHandle, l_Time, False, True)
                                         End If
                                     Else
-                                        ' The symbol matched no row in either collection, so the
-                                        ' message is only logged.
+                                        ' No row of either collection matched, so the message is
+                                        ' only logged.
                                         Logger.WriteLog(fn.MsgSymbolNotFound & msSymbol)
                                     End If
                                 End If
                             Catch ex As System.Exception
+                                Logger.WriteLog(ex.Message + ex.StackTrace)
                             End Try
                         End If
                     End If
@@ -434,7 +449,7 @@ Partial Public Class frmOrderExecutionSummary
                                             ' 10.30 gives (50 × 10.30 + 100 × 10.00) / 150 =
                                             ' 10.10. With no earlier fill the new price is used as
                                             ' is. A blank quantity or price throws here, before
-                                            ' any cell is written, and the outer handler swallows
+                                            ' any cell is written, and the outer handler logs
                                             ' it, so the row stays unchanged.
                                             If CInt(sTotalQty) > 0 _
                                             Then
@@ -664,9 +679,9 @@ Partial Public Class frmOrderExecutionSummary
                                                             lvItems.SetModifiedValueToRecordNew(FormatNumber(CStr(CInt(sOutstandingQty) - CInt(sNewQty)), 0, TriState.True, GroupDigits:=TriState.False), iRowHandle, l_OutstandingQty, False, True)
                                                             lvItems.SetModifiedValueToRecordNew(FormatNumber(CStr(CInt(sTotalQty) + CInt(sNewQty)), 0, TriState.True, GroupDigits:=TriState.False), iRowHandle, l_ExecutedQty, False, True)
                                                         End If
-                                                        ' The market used for decimals is read from the main
-                                                        ' list at the New collection's index.
-                                                        Dim sMDPMarketID As String = lvItems.GetItemAt(iRowHandle, l_MarketID)
+                                                        ' The market used for decimals is read from the
+                                                        ' matched row of the New collection.
+                                                        Dim sMDPMarketID As String = lvItems.GetItemAtNew(iRowHandle, l_MarketID)
                                                         If sMDPMarketID = Constants.General.MKT_CURRENCY Then
                                                             If gbGroupDigits Then
                                                                 lvItems.SetModifiedValueToRecordNew(FormatNumber(dNewAvgPrice, 4, TriState.True, GroupDigits:=TriState.True), iRowHandle, l_AvgPrice, False, True)
@@ -699,7 +714,7 @@ Partial Public Class frmOrderExecutionSummary
                                                         Else
                                                             lvItems.SetModifiedValueToRecordNew(FormatNumber(CInt(sTotalQty) + CInt(sNewQty), 0, TriState.True, GroupDigits:=TriState.False), iRowHandle, l_ExecutedQty, False, True)
                                                         End If
-                                                        Dim sMDPMarketID As String = lvItems.GetItemAt(iRowHandle, l_MarketID)
+                                                        Dim sMDPMarketID As String = lvItems.GetItemAtNew(iRowHandle, l_MarketID)
                                                         If sMDPMarketID = Constants.General.MKT_CURRENCY Then
                                                             If gbGroupDigits Then
                                                                 lvItems.SetModifiedValueToRecordNew(FormatNumber(dNewAvgPrice, 4, TriState.True, GroupDigits:=TriState.True), iRowHandle, l_AvgPrice, False, True)
@@ -761,6 +776,7 @@ Partial Public Class frmOrderExecutionSummary
                             End If
                         End If
                     Catch ex As System.Exception
+                        Logger.WriteLog(ex.Message + ex.StackTrace)
                     End Try
                 End If
 
@@ -772,9 +788,12 @@ Partial Public Class frmOrderExecutionSummary
                     lvItems.UpdateColumnFiltering()
                     ShowSum()
                     AddHandler lvItems.ItemsChanged, New EventHandler(Of ItemsChangedEventArgs)(AddressOf lvItems_ItemsChanged)
+                    bItemsChangedDetached = False
                 End If
             End SyncLock
         Catch ex As System.Exception
+        Finally
+            If bItemsChangedDetached Then AddHandler lvItems.ItemsChanged, New EventHandler(Of ItemsChangedEventArgs)(AddressOf lvItems_ItemsChanged)
         End Try
     End Sub
 

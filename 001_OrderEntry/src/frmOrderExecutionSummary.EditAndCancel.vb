@@ -215,10 +215,9 @@ overHere:
                 CancelOrders(False)
 
                 Me.Cursor = Cursors.WaitCursor
-                ' This starts non-empty, so the IsNullOrEmpty tests on it pass whenever it has not
-                ' been reassigned, and the ID list built here always begins with VALUE_ZERO and a
-                ' PIPE.
-                Dim pstrFIds As String = clsConstant.VALUE_ZERO
+                ' This starts empty, so the IsNullOrEmpty tests on it are true until an ID is
+                ' appended, and each ID added here is followed by a PIPE.
+                Dim pstrFIds As String = String.Empty
                 ' On a live socket each open row with an account code and buy/sell value is
                 ' cancelled on its own through SendCancelGrouped. A row whose send fails, or which
                 ' lacks those fields, has its OE ID collected in pstrFIds for the request sent
@@ -423,7 +422,7 @@ overHere:
                     Dim FIDValueArray(shrNoOfPacket + 4) As String
                     Dim shrCntr As Short = 0
                     Dim sbChunk As New StringBuilder
-                    Dim pstrFIds As String = clsConstant.VALUE_ZERO
+                    Dim pstrFIds As String = String.Empty
                     If blnConnected AndAlso Not socket_Renamed Is Nothing AndAlso socket_Renamed.ConnectedToServer Then
                         If iOeId <> -999 AndAlso iFriendlyColIndex <> -999 AndAlso iAccCodeColIndex <> -999 AndAlso iBSColInd <> -999 Then
                             For cnt = 0 To intNoOrder
@@ -447,7 +446,7 @@ overHere:
                     End If
 
                     If pendingCancel = False AndAlso String.IsNullOrEmpty(pstrFIds) Then
-                        Dim cnt As Integer = intNoOrder - 1
+                        Dim cnt As Integer = intNoOrder
                         For cta = 0 To cnt
 
                             If lstExecSummary.GetItemAt(cta, miOEReason).Trim.ToString <> clsConstant.ORDER_STATUS_CLOSED AndAlso lstExecSummary.GetItemAt(cta, miOEReason).ToString.Trim <> clsConstant.ORDER_STATUS_DELETED Then
@@ -493,7 +492,7 @@ overHere:
                         pendingCancel = True
                     End If
 
-                    If pendingCancel = False OrElse String.IsNullOrEmpty(pstrFIds) Then
+                    If String.IsNullOrEmpty(pstrFIds) = False Then
                         If Not String.IsNullOrEmpty(pstrFIds) AndAlso pstrFIds.LastIndexOf(clsConstant.PIPE) <> 0 Then
                             pstrFIds = pstrFIds.Remove(pstrFIds.Length - 1, 1)
                         End If
@@ -525,6 +524,8 @@ overHere:
             End If
 
         Catch Excp As Exception
+            Logger.WriteLog("Cancel All failed " & Excp.Message)
+            DisplayMessage(Me, Excp.Message, ApplicationTitle, Me.Text, MessageBoxIcon.Error)
         End Try
 
         CancelOrders(True)

@@ -352,7 +352,7 @@ Partial Public Class frmOrderExecutionSummary
                     FindOrderSummaryandTradebook(pblnGetValuesFromControl, pblnSetPrefix, pstrOrdNum, pstrUsId, pstrExch, pstrToken, pstrTrdNum, pstrOrdTrnsCd, pobjRecordHelper)
                 End If
             Else
-                FindTradesFromWebServer(pblnGetValuesFromControl, pblnSetPrefix, pstrTrdNum, pstrUsId, pstrExch, pstrToken, pstrTrdNum, pstrOrdTrnsCd, pobjRecordHelper)
+                FindTradesFromWebServer(pblnGetValuesFromControl, pblnSetPrefix, pstrOrdNum, pstrUsId, pstrExch, pstrToken, pstrTrdNum, pstrOrdTrnsCd, pobjRecordHelper)
             End If
 
             ' Focus moves to the list only on a manual search that produced rows.
@@ -372,9 +372,9 @@ Partial Public Class frmOrderExecutionSummary
     ''' </summary>
     Private Function CheckForFilter(ByRef pobjScriptInfo As Utilities.IScript) As Boolean
         Dim blnSatisfiesFilter As Boolean = False
-        Dim pstrExchangeID As String = UtilityExchangeMarket.GetExchangeString(pobjScriptInfo.ExchangeId)
-        Dim pstrMarketId As String = UtilityExchangeMarket.GetMarketString(pobjScriptInfo.MarketId)
         Try
+            Dim pstrExchangeID As String = UtilityExchangeMarket.GetExchangeString(pobjScriptInfo.ExchangeId)
+            Dim pstrMarketId As String = UtilityExchangeMarket.GetMarketString(pobjScriptInfo.MarketId)
             ''Added conditon pobjScriptInfo is nothing case for ZALVITRO
             If String.IsNullOrWhiteSpace(m_arrStrFilter(CShort(0))) AndAlso String.IsNullOrWhiteSpace(m_arrStrFilter(CShort(6))) AndAlso String.IsNullOrWhiteSpace(m_arrStrFilter(CShort(2))) Then
                 blnSatisfiesFilter = True

@@ -252,7 +252,7 @@ Partial Public Class frmOrderSlicing
                 Return False
             End If
         End If
-        If String.IsNullOrWhiteSpace(txtTrigPrice.Text) Then
+        If String.IsNullOrWhiteSpace(txtQuantity.Text) Then
             pstrOutput = MESSAGE_QUANTITY_NOT_BLANK
             txtQuantity.Focus()
             Return False
@@ -302,12 +302,12 @@ Partial Public Class frmOrderSlicing
         Else
             If ExchangeMaster.GetExchangeId(cmbExchange.Text) <> Constants.General.EX_ZALVITRO_VALUE Then
                 ' Prices are compared in hundredths. 100.25 becomes 10025, and digits beyond two
-                ' decimals are rounded by CLng. A price of 0 or below is rejected, and a trigger
-                ' of 0 skips the side check. A buy fails when price exceeds trigger, and a sell
-                ' fails when price is below trigger.
+                ' decimals are rounded by CLng. A price of 0 or below is rejected, and a blank
+                ' trigger or one of 0 skips the side check. A buy fails when price exceeds
+                ' trigger, and a sell fails when price is below trigger.
                 lngPriceInTicks = CLng(CDbl(txtPrice.Text) * 100)
                 If lngPriceInTicks > 0 Then
-                    lngTriggerPicesInTicks = CLng(CDbl(txtTrigPrice.Text) * 100)
+                    If String.IsNullOrWhiteSpace(txtTrigPrice.Text) = False Then lngTriggerPicesInTicks = CLng(CDbl(txtTrigPrice.Text) * 100)
                     If lngTriggerPicesInTicks <> 0 Then
                         If strBuySellIndicator = Constants.General.BUY Then
                             If lngPriceInTicks > lngTriggerPicesInTicks Then
@@ -384,7 +384,7 @@ Partial Public Class frmOrderSlicing
             ' CLng rounds the quotient to nearest with ties to even, not down. For example,
             ' 1000/30 gives 33.
             Dim lngSteps As Long = CLng((CLng(txtQuantity.Text) / lngIOCTimeoutValue))
-            If CLng(txtSliceQuantity.Text) <> 0 Then
+            If String.IsNullOrWhiteSpace(txtSliceQuantity.Text) = False AndAlso CLng(txtSliceQuantity.Text) <> 0 Then
                 If lngSteps > CLng(txtSliceQuantity.Text) Then
                     blnStepDestination = True
                     While lngSteps > CLng(txtSliceQuantity.Text)
@@ -408,7 +408,7 @@ Partial Public Class frmOrderSlicing
                     If blnStepDestChanged = False Then
                         lngIOCTimeoutValue -= 1
                         lngSteps = CLng((CLng(txtQuantity.Text) / lngIOCTimeoutValue))
-                        While lngSteps > CLng(txtSliceQuantity.Text)
+                        While String.IsNullOrWhiteSpace(txtSliceQuantity.Text) = False AndAlso CLng(txtSliceQuantity.Text) <> 0 AndAlso lngSteps > CLng(txtSliceQuantity.Text)
                             blnStepDestChanged = True
                             lngIOCTimeoutValue += 1
                             lngSteps = CLng((CLng(txtQuantity.Text) / lngIOCTimeoutValue))
@@ -551,7 +551,6 @@ Partial Public Class frmOrderSlicing
 
                     If decRemainingAmountRoundOff < 50 Then
                         dblReturnValue -= decRemainingAmount
-                        dblReturnValue -= decTickSize
                     Else
                         dblReturnValue -= decRemainingAmount
                         dblReturnValue += decTickSize

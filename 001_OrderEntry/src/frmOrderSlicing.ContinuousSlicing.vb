@@ -275,11 +275,11 @@ Partial Public Class frmOrderSlicing
                         While True
                             ' This mode stops on the number of messages sent. It never asks
                             ' GetNextSliceQuantity; each order gets the even share of the total.
-                            If lngLoopCount = plngRQTY + 1 Then
+                            If lngLoopCount > plngRQTY Then
                                 Exit While
                             End If
                             For intCount2 As Integer = 0 To mArlOrdInfo.Count - 1
-                                If lngLoopCount = 1 OrElse (obj_Stopwatch.ElapsedMilliseconds / 1000) >= pintMinimumTimeToUpdate Then
+                                If lngLoopCount <= plngRQTY AndAlso (lngLoopCount = 1 OrElse (obj_Stopwatch.ElapsedMilliseconds / 1000) >= pintMinimumTimeToUpdate) Then
 
                                     Logger.WriteLog("Time Elapsed From retry attempt = ")
                                     Logger.WriteLog("index = " & mvarMessageType & ", Order Recieved from MessageReceiver")
@@ -293,14 +293,14 @@ Partial Public Class frmOrderSlicing
                                     If CType(mArlOrdInfo(intCount2), OrderEntry.OrderInfo).Market = Constants.General.MKT_EQUITY Then
 
                                         CType(mArlOrdInfo(intCount2), OrderEntry.CashOrderEntry).Price = GetPrice(lngLoopCount, CType(mArlOrdInfo(intCount2), OrderEntry.CashOrderEntry).Price)
-                                        CType(mArlOrdInfo(intCount2), OrderEntry.CashOrderEntry).Volume = plngTotalQuantity / plngRQTY
+                                        CType(mArlOrdInfo(intCount2), OrderEntry.CashOrderEntry).Volume = (plngTotalQuantity * lngLoopCount) \ plngRQTY - (plngTotalQuantity * (lngLoopCount - 1)) \ plngRQTY
                                         CType(mArlOrdInfo(intCount2), OrderEntry.CashOrderEntry).Reason = FORCE_FULL_ORDER_REASON & intCount2
 
                                     Else
 
 
                                         CType(mArlOrdInfo(intCount2), OrderEntry.DerivativesOrderEntry).Price = GetPrice(lngLoopCount, CType(mArlOrdInfo(intCount2), OrderEntry.DerivativesOrderEntry).Price)
-                                        CType(mArlOrdInfo(intCount2), OrderEntry.DerivativesOrderEntry).Volume = plngTotalQuantity / plngRQTY
+                                        CType(mArlOrdInfo(intCount2), OrderEntry.DerivativesOrderEntry).Volume = (plngTotalQuantity * lngLoopCount) \ plngRQTY - (plngTotalQuantity * (lngLoopCount - 1)) \ plngRQTY
                                         CType(mArlOrdInfo(intCount2), OrderEntry.DerivativesOrderEntry).UserRemarks = FORCE_FULL_ORDER_REASON & intCount2
                                     End If
 
@@ -345,6 +345,7 @@ Partial Public Class frmOrderSlicing
 
                                     intSliceQty = GetNextSliceQuantity()
                                     If intSliceQty > 0 Then
+                                        lngLoopCount += 1
 
                                         If CType(mArlOrdInfo(intCount2), OrderEntry.OrderInfo).Market = Constants.General.MKT_EQUITY Then
 
@@ -406,8 +407,10 @@ Partial Public Class frmOrderSlicing
         Else
 
             Control.CheckForIllegalCrossThreadCalls = False
-            lstbxMessages.Enabled = True
-            infProgress.Visible = False
+            Me.BeginInvoke(New System.Windows.Forms.MethodInvoker(Sub()
+                                                                      lstbxMessages.Enabled = True
+                                                                      infProgress.Visible = False
+                                                                  End Sub))
 
 
         End If
@@ -435,7 +438,7 @@ Partial Public Class frmOrderSlicing
         If pdblPrice > 0 AndAlso e.KeyCode = System.Windows.Forms.Keys.Down Then
 
 
-            If (pdblValue <> CDbl(pdblPrice)) Then
+            If (pdblValue >= CDbl(pdblPrice)) Then
                 strTextBox.Text = pdblValue - CDbl(pdblPrice)
             End If
 
@@ -478,6 +481,10 @@ Partial Public Class frmOrderSlicing
     End Sub
 
     Private Sub ShowReportStatus(ByVal p0 As String)
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New ReportStatusDelegate(AddressOf ShowReportStatus), New Object() {p0})
+            Return
+        End If
         Control.CheckForIllegalCrossThreadCalls = False
 
         CommonDialog.MyMessage.Show(FORCE_FULL_ORDER_DELTA, FORCE_FULL_ORDER_MESSAGE_CAPTION, p0, CommonDialog.CustomDialogButtons.OK, CommonDialog.CustomDialogIcons.Information)

@@ -252,9 +252,10 @@ Partial Public Class frmOrderSlicing
         Me.m_strBookType = Me.cmbStatus.Text
         Me.m_strProductCode = Me.cmbDuration.Text
 
-        ' CLng throws on an empty or non-numeric volume box, unlike the optional fields below,
-        ' which fall back to 0.
-        Me.m_lngMinimumQuality = CLng(Me.txtVolume.Text)
+        ' A blank volume box leaves the 0 set by ClearVariables, like the optional fields below.
+        If Not String.IsNullOrWhiteSpace(Me.txtVolume.Text) Then
+            Me.m_lngMinimumQuality = CLng(Me.txtVolume.Text)
+        End If
         ' A blank minimum fill leaves the 0 set by ClearVariables.
         If Not String.IsNullOrWhiteSpace(Me.txtMinimumFil.Text) Then
             Me.m_lngMinimumFill = CLng(Me.txtMinimumFil.Text)
@@ -549,7 +550,7 @@ Partial Public Class frmOrderSlicing
             ' time starts equal to it.
             Dim tempStartTime As Date = Now
 
-            dtpStartTimeTimeDate.Value = tempStartTime.Subtract(New TimeSpan(0, 0, Now.Second))
+            dtpStartTimeTimeDate.Value = tempStartTime.AddTicks(-(tempStartTime.Ticks Mod TimeSpan.TicksPerMinute))
             dtpEndTimeTimeDate.Value = dtpStartTimeTimeDate.Value
             Me.pnlEndTime.Visible = True
             Me.pnlStartTime.Visible = False

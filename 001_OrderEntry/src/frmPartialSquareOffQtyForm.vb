@@ -5,6 +5,7 @@ Public Class frmPartialSquareOffQtyForm
 
 
     Private intCFAvailableForSquaringOff As Integer
+    Private blnQtyAccepted As Boolean
     ''' <summary>
     ''' Raised from Closing on every close: -1 means cancelled, otherwise the accepted quantity.
     ''' </summary>
@@ -40,6 +41,7 @@ Public Class frmPartialSquareOffQtyForm
         ElseIf CDbl(txtQty.Text) = 0 Then
             CommonDialog.MyMessage.Show(GlobalMembers.strQtySholdBeGreater, GlobalMembers.THEMES, Me.Text, CommonDialog.CustomDialogIcons.Exclamation)
         Else
+            Me.blnQtyAccepted = True
             Me.Close()
         End If
     End Sub
@@ -52,9 +54,12 @@ Public Class frmPartialSquareOffQtyForm
     End Sub
 
     Private Sub frmPartialSquareOffQtyForm_Closing(ByVal sender As Object, ByVal e As CancelEventArgs) Handles Me.Closing
-        ' An empty box is reported as zero rather than passed to CInt.
+        ' An empty box never reaches CInt, and any entry not accepted through OK is reported as -1.
         If txtQty.Text.Trim.Length = 0 Then
             txtQty.Text = 0
+        End If
+        If Not Me.blnQtyAccepted Then
+            txtQty.Text = -1
         End If
         RaiseEvent QtySelected(CInt(txtQty.Text))
     End Sub

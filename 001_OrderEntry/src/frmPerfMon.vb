@@ -85,4 +85,11 @@ Public Class frmPerfMon
         ' loop.
         Me.myTimeForDisplay = New System.Threading.Timer(timercallback, Nothing, 0, 100)
     End Sub
+
+    Private Sub Form_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        If Me.myTimeForDisplay IsNot Nothing Then
+            Me.myTimeForDisplay.Dispose()
+            Me.myTimeForDisplay = Nothing
+        End If
+    End Sub
 End Class

@@ -986,7 +986,7 @@ Partial Class frmProfile
         Me.txtBranchCode.ForeColor = System.Drawing.SystemColors.ControlText
         Me.txtBranchCode.Location = New System.Drawing.Point(128, 43)
         Me.txtBranchCode.Name = a.fn.퀐큠()
-        Me.txtBranchCode.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
+        Me.txtBranchCode.PasswordChar = Global.Microsoft.VisualBasic.ChrW(0)
         Me.txtBranchCode.Size = New System.Drawing.Size(120, 20)
         Me.txtBranchCode.TabIndex = 5
         Me.txtBranchCode.Text = a.fn.퀈()

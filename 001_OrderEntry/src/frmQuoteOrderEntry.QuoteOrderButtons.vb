@@ -299,10 +299,10 @@ Partial Public Class frmQuoteOrderEntry
         Dim objOrderInfo As OrderEntry.OrderInfo
         Dim objCashOrderEntry As OrderEntry.CashOrderEntry
         Dim objDerivativesOrderEntry As OrderEntry.DerivativesOrderEntry
-        ' A list is always returned, so this test passes even when the script was not found, and
-        ' marrBuySellEntries is then left empty.
-        If alOrderInfo IsNot Nothing Then
-            marrBuySellEntries = New ArrayList
+        ' A list is always returned, and it is empty when the script was not found:
+        ' marrBuySellEntries is then left empty and nothing is sent.
+        marrBuySellEntries = New ArrayList
+        If alOrderInfo IsNot Nothing AndAlso alOrderInfo.Count > 0 Then
             For Each objOrderInfo In alOrderInfo
                 If mintSelectedMarket = Constants.General.MKT_EQUITY_VALUE Then
                     ' The textbox text is converted implicitly to the volume. The KeyPress

@@ -304,7 +304,7 @@ Partial Public Class frmQuoteOrderEntry
                     Else
                         lTxtBox.Text = Price - Tick
                     End If
-                    If Price < 0 Then
+                    If Price - Tick < 0 Then
                         lTxtBox.Text = STR_ZERO
                     End If
                 ElseIf Tick > 0 AndAlso e.KeyCode = Keys.Up Then
@@ -443,6 +443,7 @@ Partial Public Class frmQuoteOrderEntry
                     Me.lblCreatedTime.Text = Now.ToString
                 End If
             Else
+                a_returnStatus = False
                 MyMessage.Show(C_MSG_ADD_POS_EMPTY, gCommonMsg, Me.Text, CustomDialogIcons.Information)
             End If
         ElseIf CType(cmbOrderType, System.Windows.Forms.ComboBox).Text.Trim.ToUpper = C_ADD_AMT_VALUE.Trim.ToUpper Then
@@ -477,10 +478,9 @@ Partial Public Class frmQuoteOrderEntry
             ' strategy.
             l_SecDetStr = CStr(m_SecurityCode) & C_TOKEN_SEPERATOR & CStr(m_MarketType) & C_TOKEN_SEPERATOR & CStr(m_ExpiryDate)
             l_StrategyKey = CStrategy_Key.Text & C_TOKEN_SEPERATOR & l_SecDetStr
-            ' Values 1 and 4 always build and start a new Strategy, even when one is already
-            ' stored under the same key. In that case gStrategyColl keeps the stored one, because
-            ' registration below only adds keys that are missing.
-            If m_ComboBuySell = 1 OrElse m_ComboBuySell = 4 Then
+            ' Values 1 and 4 build and start a new Strategy only when none is stored under the
+            ' same key. Otherwise the stored one is updated and resumed or restarted as for 2.
+            If (m_ComboBuySell = 1 OrElse m_ComboBuySell = 4) AndAlso Not gStrategyColl.Contains(l_StrategyKey) Then
                 l_Strategy = New Strategy(m_OrderEntryObject, CType(CStrategy_Name, System.Windows.Forms.TextBox).Text.Trim, p_Rounds, p_Duration, CLng(CType(txtQuantity, System.Windows.Forms.TextBox).Text.Trim), l_SecDetStr, CDbl(CType(txtBook, System.Windows.Forms.TextBox).Text))
 
                 AddHandler l_Strategy.Event_ExecutedRoundsChanged, AddressOf SetExecutedRounds
@@ -495,7 +495,7 @@ Partial Public Class frmQuoteOrderEntry
                 l_Strategy.StrategyThread = l_Thread
                 l_Strategy.OrderEntryForm = Me
                 l_Strategy.StartThread(l_Msg)
-            ElseIf m_ComboBuySell = 2 Then
+            ElseIf m_ComboBuySell = 1 OrElse m_ComboBuySell = 2 OrElse m_ComboBuySell = 4 Then
                 l_Strategy = CType(gStrategyColl(l_StrategyKey), Strategy)
                 If Not l_Strategy Is Nothing Then
                     l_Strategy.SuspendThread()

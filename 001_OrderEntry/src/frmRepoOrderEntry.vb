@@ -93,6 +93,7 @@ Public Class frmRepoOrderEntry
 
         Me.Hide()
         e.Cancel = True
+        Me.ResumeLayout()
 
     End Sub
     Private Sub frmRepoOrderEntry_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
@@ -264,7 +265,7 @@ Public Class frmRepoOrderEntry
     End Sub
 
     Private Sub txtQty_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
-        Dim mstrValidKey As String = NumberDecimalSeparator & ControlChars.Back
+        Dim mstrValidKey As String = "0123456789" & NumberDecimalSeparator & ControlChars.Back
         If mstrValidKey.Contains(e.KeyChar) = False Then
             e.Handled = True
         End If
@@ -512,9 +513,13 @@ Public Class frmRepoOrderEntry
 
             mobjRepoOrderEntry.Exchange = Connection.UserExchange.GetExchangeString(ctlRepoContractSelector.ExchangeId)
             Dim rc As Utilities.ContractBase = Connection.UserContractManager(ctlRepoContractSelector, mobjRepoOrderEntry.ExchangeID)
-            ' With no contract found, only Exchange has been updated. SaveOrder still runs with
-            ' the rest of the object unchanged.
-            If IsNothing(rc) Then Exit Sub
+            ' With no contract found, the contract and its token are cleared, so SaveOrder
+            ' refuses the order instead of sending the previous order's.
+            If IsNothing(rc) Then
+                mobjRepoOrderEntry.RepoContract = Nothing
+                mobjRepoOrderEntry.Token = 0
+                Exit Sub
+            End If
             mobjRepoOrderEntry.RepoContract = CType(rc, BSEREPOContract)
             mobjRepoOrderEntry.SecurityType = mobjRepoOrderEntry.RepoContract.SecurityType
             If IsNothing(ctlRepoContractSelector.Symbol) = False AndAlso ctlRepoContractSelector.Symbol.Trim <> DefaultStr Then

@@ -221,6 +221,7 @@ Partial Public Class frmDeptOrderEntryPanel
         ' Closing is cancelled and the form is only hidden, so the same instance and its state are
         ' reused. OrderSent(True) fires before the hide.
         e.Cancel = True
+        Me.ResumeLayout()
     End Sub
 
     ''' <summary>

@@ -35,8 +35,8 @@ Public Class frmRequestResponseLog
 
         allKeys = Request.GetAllKeys
 
-        For keys As Integer = 1 To allKeys.Count - 1
-            rq = CType(Request(keys), MyRequest)
+        For Each key As Integer In allKeys
+            rq = CType(Request(key), MyRequest)
             sServletName = rq.ServletName
 
             ' Each servlet name is added only once, and its request list is fetched only on first
@@ -87,6 +87,10 @@ Public Class frmRequestResponseLog
         rtfResponse.Clear()
 
         rq = CType(lbxTimeBased.SelectedItem, MyRequest)
+        If rq Is Nothing Then
+            Me.ResumeLayout()
+            Exit Sub
+        End If
 
         sb.Append(a.fn.큎퀧())
         sb.Append(rq.URL)
@@ -172,6 +176,10 @@ Public Class frmRequestResponseLog
         rtfResponse.Clear()
 
         req = CType(lbxServlet.SelectedItem, MyRequest)
+        If req Is Nothing Then
+            Me.ResumeLayout()
+            Exit Sub
+        End If
 
         sb.Append(a.fn.큎퀧())
         sb.Append(req.URL)

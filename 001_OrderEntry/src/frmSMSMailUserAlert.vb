@@ -119,7 +119,7 @@ Partial Public Class frmSMSMailUserAlert
             ' order only, 3 trade only. The SMS code goes under int_TransactionSMSMailType.
             If Not chkEveryTransactionSMS.Checked AndAlso Not chkOrderTransactionSMS.Checked AndAlso Not chkTraderTransactionSMS.Checked Then
                 values(3) = 0 'NO SMS
-            ElseIf chkEveryTransactionSMS.Checked AndAlso chkTraderTransactionSMS.Checked AndAlso chkOrderTransactionSMS.Checked Then
+            ElseIf chkEveryTransactionSMS.Checked OrElse (chkTraderTransactionSMS.Checked AndAlso chkOrderTransactionSMS.Checked) Then
                 values(3) = 1 'All Trasaction SMS
             ElseIf chkOrderTransactionSMS.Checked AndAlso Not chkEveryTransactionSMS.Checked AndAlso Not chkTraderTransactionSMS.Checked Then
                 values(3) = 2 'Only Order Transaction SMS
@@ -130,7 +130,7 @@ Partial Public Class frmSMSMailUserAlert
             ' The mail code goes under int_EMailTransactionType, using the same 0 to 3 scheme.
             If Not chkEveryTransactionMail.Checked AndAlso Not chkTradeTransactionMail.Checked AndAlso Not chkOrderTransactionMail.Checked Then
                 values(4) = 0 'No Mail
-            ElseIf chkEveryTransactionMail.Checked AndAlso chkTradeTransactionMail.Checked AndAlso chkOrderTransactionMail.Checked Then
+            ElseIf chkEveryTransactionMail.Checked OrElse (chkTradeTransactionMail.Checked AndAlso chkOrderTransactionMail.Checked) Then
                 values(4) = 1 'All Transaction Mail
             ElseIf Not chkEveryTransactionMail.Checked AndAlso Not chkTradeTransactionMail.Checked AndAlso chkOrderTransactionMail.Checked Then
                 values(4) = 2 'Only Order Transaction mail

@@ -235,6 +235,7 @@ Partial Public Class frmScripAdd
         Else
             RaiseEvent ScripSearchControlVisible()
         End If
+        MyBase.OnVisibleChanged(e)
     End Sub
 
 #Region " SetFocus Explicitly declared"

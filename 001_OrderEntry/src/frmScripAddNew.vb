@@ -105,7 +105,7 @@ Public Class frmScripAddNew
         Dim lstrArg As String
         IsValidationFinishedForF1F2 = True
 
-        If getctlScript.ToString() = "CtlScriptAdd" Then
+        If getctlScript Is Me.ctlScriptAdd Then
             Dim lstrKey As String
             ' The single-leg key is the market watch id plus "_0"; for example, id 5 gives "5_0".
             lstrKey = Me.ctlScriptAdd.MarketWatchId.ToString() + "_" + "0"
@@ -304,6 +304,7 @@ Public Class frmScripAddNew
     End Sub
 
     Protected Overrides Sub OnVisibleChanged(ByVal e As EventArgs)
+        MyBase.OnVisibleChanged(e)
         If Me.Visible Then
             RaiseEvent ScripSearchControlVisible()
 

@@ -221,11 +221,12 @@ Partial Public Class ConnectionSettings
     Private Sub btnOpenSortIPs_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOpenSortIPs.Click
         ' The tool starts from the current main server text, which is replaced only when the
         ' dialog returns OK.
-        Dim frmsortips As New frmSortIPs(txtMainServerIP1.Text)
-        If frmsortips.ShowDialog = DialogResult.OK Then
-            txtMainServerIP1.Clear()
-            txtMainServerIP1.Text = frmsortips.SelectedIp
-        End If
+        Using frmsortips As New frmSortIPs(txtMainServerIP1.Text)
+            If frmsortips.ShowDialog = DialogResult.OK Then
+                txtMainServerIP1.Clear()
+                txtMainServerIP1.Text = frmsortips.SelectedIp
+            End If
+        End Using
     End Sub
 #End Region '"Form Level Events"
 
@@ -493,17 +494,14 @@ Partial Public Class ConnectionSettings
         End If
 
         If txtProxyServerPort.Text.Trim.Length > 0 Then
-            ' Convert.ToInt16 takes values up to 32767 only, while ValidateForm allows ports up to
-            ' 65535. A larger port raises OverflowException here, SaveConnectionSettings logs it,
-            ' and SaveSettings below is never reached.
-            moConnectionSettingsforRegisteredUser.ProxyPort = Convert.ToInt16(txtProxyServerPort.Text.Trim)
+            moConnectionSettingsforRegisteredUser.ProxyPort = Convert.ToInt32(txtProxyServerPort.Text.Trim)
         Else
             ' A blank proxy port is saved as 80.
             moConnectionSettingsforRegisteredUser.ProxyPort = 80
         End If
 
         If txtProxyServerSocksPort.Text.Trim.Length > 0 Then
-            moConnectionSettingsforRegisteredUser.ProxySocksPort = Convert.ToInt16(txtProxyServerSocksPort.Text.Trim)
+            moConnectionSettingsforRegisteredUser.ProxySocksPort = Convert.ToInt32(txtProxyServerSocksPort.Text.Trim)
         Else
             ' A blank socks port is saved as 1080. It shows blank again only when the stored value
             ' is not above zero.

@@ -67,7 +67,7 @@ Partial Public Class frmSetConnection
         If _tmpConn.Server IsNot Nothing Then
             ip = _tmpConn.Server
         End If
-        If ip.IndexOf("AwsServer") > 0 Then btnOpenSortIPs.Visible = True
+        If ip.IndexOf("AwsServer") >= 0 Then btnOpenSortIPs.Visible = True
         txtMainServerIP1.Text = ip
 
         If _tmpConn.ProxyServer IsNot Nothing Then
@@ -107,12 +107,13 @@ Partial Public Class frmSetConnection
     Private Sub btnOpenSortIPs_Click(sender As Object, e As EventArgs) Handles btnOpenSortIPs.Click
         ' The picker starts from the current server text. The text is replaced only when the
         ' picker returns OK.
-        Dim ips As New frmSortIPs(txtMainServerIP1.Text)
-        Me.Parent = ips.ActiveMdiChild
-        If ips.ShowDialog() = DialogResult.OK Then
-            txtMainServerIP1.Clear()
-            txtMainServerIP1.Text = ips.SelectedIp
-        End If
+        Using ips As New frmSortIPs(txtMainServerIP1.Text)
+            Me.Parent = ips.ActiveMdiChild
+            If ips.ShowDialog() = DialogResult.OK Then
+                txtMainServerIP1.Clear()
+                txtMainServerIP1.Text = ips.SelectedIp
+            End If
+        End Using
     End Sub
     Private Sub ConnTypeSetting()
         Dim connection_Transmission_Type As String
@@ -154,7 +155,7 @@ Partial Public Class frmSetConnection
         End If
 
         If txtProxyServerPort.Text.Trim().Length > 0 Then
-            _tmpConn.ProxyPort = Convert.ToInt16(txtProxyServerPort.Text.Trim())
+            _tmpConn.ProxyPort = Convert.ToInt32(txtProxyServerPort.Text.Trim())
         Else
             ' 80 is used when the port box is blank, which validation allows only when the whole
             ' proxy section is blank.
@@ -288,17 +289,17 @@ Partial Public Class frmSetConnection
             Return False
         End If
 
-        If Not IsNumericRange(txtProxyServerIP2.Text, 1, 255, True, QuestionMarkChar, errMsg) Then
+        If Not IsNumericRange(txtProxyServerIP2.Text, 0, 255, True, QuestionMarkChar, errMsg) Then
             CommonDialog.MyMessage.Show("Proxy IP address you entered is not a valid IP address.", CustomDialogMessageBox, Text, CommonDialog.CustomDialogIcons.ImageExclamation)
             txtProxyServerIP2.Focus()
             Return False
         End If
-        If Not IsNumericRange(txtProxyServerIP3.Text, 1, 255, True, QuestionMarkChar, errMsg) Then
+        If Not IsNumericRange(txtProxyServerIP3.Text, 0, 255, True, QuestionMarkChar, errMsg) Then
             CommonDialog.MyMessage.Show("Proxy IP address you entered is not a valid IP address.", CustomDialogMessageBox, Text, CommonDialog.CustomDialogIcons.ImageExclamation)
             txtProxyServerIP3.Focus()
             Return False
         End If
-        If Not IsNumericRange(txtProxyServerIP4.Text, 1, 255, True, QuestionMarkChar, errMsg) Then
+        If Not IsNumericRange(txtProxyServerIP4.Text, 0, 255, True, QuestionMarkChar, errMsg) Then
             CommonDialog.MyMessage.Show("Proxy IP address you entered is not a valid IP address.", CustomDialogMessageBox, Text, CommonDialog.CustomDialogIcons.ImageExclamation)
             txtProxyServerIP4.Focus()
             Return False

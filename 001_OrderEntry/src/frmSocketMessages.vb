@@ -66,6 +66,14 @@ Partial Public Class frmSocketMessages
     Public Sub SelectedListview()
 
         Dim e As ListView = Nothing
+        For Each ctrlTabcontrol As Control In pnlTabs.Controls
+            If TypeOf ctrlTabcontrol Is TabControl AndAlso CType(ctrlTabcontrol, TabControl).SelectedTab IsNot Nothing Then
+                For Each ctrl As Control In CType(ctrlTabcontrol, TabControl).SelectedTab.Controls
+                    If TypeOf ctrl Is ListView Then e = CType(ctrl, ListView)
+                Next
+            End If
+        Next
+        If e Is Nothing Then Return
         ' show the name of the listview
         MyMessage.Show(e.Name.ToString, My.Resources.Information_LBL, Me.Text, CustomDialogIcons.Information)
 
@@ -76,7 +84,12 @@ Partial Public Class frmSocketMessages
         'Instantiate tabcontrol
         Dim objctrlTabcontrol As New TabControl
         'Add the tab to panel
+        Dim objOldControls(pnlTabs.Controls.Count - 1) As Control
+        pnlTabs.Controls.CopyTo(objOldControls, 0)
         If pnlTabs.Controls.Count > 0 Then pnlTabs.Controls.Clear()
+        For Each objOldControl As Control In objOldControls
+            If TypeOf objOldControl Is TabControl Then objOldControl.Dispose()
+        Next
         ' Clearing first keeps a single TabControl in the panel, which the loops over
         ' pnlTabs.Controls rely on.
         pnlTabs.Controls.Add(objctrlTabcontrol)
@@ -349,11 +362,13 @@ Partial Public Class frmSocketMessages
             If TypeOf ctrlTabcontrol Is TabControl Then
                 ctrlTab = CType(ctrlTabcontrol, TabControl)
                 ctrlTabPages = ctrlTab.SelectedTab
-                For Each ctrlListView As Control In ctrlTabPages.Controls
-                    If TypeOf ctrlListView Is ListView Then
-                        objctrlListViews = CType(ctrlListView, ListView)
-                    End If
-                Next
+                If ctrlTabPages IsNot Nothing Then
+                    For Each ctrlListView As Control In ctrlTabPages.Controls
+                        If TypeOf ctrlListView Is ListView Then
+                            objctrlListViews = CType(ctrlListView, ListView)
+                        End If
+                    Next
+                End If
             End If
         Next
         ' Only the list view on the selected tab is exported. With no rows, the save dialog is not
@@ -432,9 +447,9 @@ Partial Public Class frmSocketMessages
                 If TypeOf ctrl Is ListView Then
                     objctrlListView = CType(ctrl, ListView)
                     ' The tab page name is the TabPage prefix followed by the message code, so
-                    ' removing the prefix gives the key back. Convert.ToInt16 throws for a code
-                    ' outside -32768 to 32767 or for a name that is not numeric after the prefix.
-                    sintKey = Convert.ToInt16(pobjctrlTabPage.Name.ToString.Replace(My.Resources.MyMessages.TabPage, My.Resources.MyMessages.Empty_STR))
+                    ' removing the prefix gives the key back. Convert.ToInt32 throws for a name
+                    ' that is not numeric after the prefix.
+                    sintKey = Convert.ToInt32(pobjctrlTabPage.Name.ToString.Replace(My.Resources.MyMessages.TabPage, My.Resources.MyMessages.Empty_STR))
                     ' The Hashtable returns Nothing for a missing key, and the tab then stays
                     ' empty.
                     sarrIncomingMessages = objSocketHashtable(sintKey)
@@ -443,8 +458,8 @@ Partial Public Class frmSocketMessages
                         For sintIndex = 0 To (sarrIncomingMessages.Count - 1)
                             Dim sstrMessage As String
                             sstrMessage = CType(sarrIncomingMessages(sintIndex), String)
-                            ' The first stored message of a code only builds the columns and is
-                            ' not added as a row, so rows start at the second message.
+                            ' The first stored message of a code also builds the columns before
+                            ' it is added as a row.
                             If sintIndex = 0 Then
                                 Dim sstrElements() As String
                                 ' Headers are looked up by the code in the first field of that
@@ -453,9 +468,8 @@ Partial Public Class frmSocketMessages
                                 sstrElements = sstrMessage.Split("|"c)
                                 'initialize listview headers and add the messagecode as columnheader
                                 InitializeListviewHeaders(objctrlListView, CInt(sstrElements(0)), sarrIncomingMessages)
-                            Else
-                                SplitMessage(objctrlListView, sstrMessage)
                             End If
+                            SplitMessage(objctrlListView, sstrMessage)
                         Next
                     End If
 

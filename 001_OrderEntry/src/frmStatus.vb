@@ -104,8 +104,7 @@ Public Class frmStatus
 
         Dim fieldNames(2) As String
         Dim fieldValues(2) As String
-        ' Starts as the empty resource so the parse below still receives a string when the post
-        ' throws.
+        ' Starts as the empty resource so the response holds a string before the post returns.
         Dim response As String = My.Resources.EMPTY
         Cursor = Cursors.WaitCursor
 
@@ -114,6 +113,7 @@ Public Class frmStatus
         Catch exp As Exception
             CommonDialog.MyMessage.Show(exp.Message, Text, CStr(0))
             Cursor = Cursors.Default
+            Exit Sub
         End Try
         Cursor = Cursors.Default
         myRecordHelper = New RecordHelper(response)
@@ -260,6 +260,7 @@ Public Class frmStatus
             ' row's status cell.
             If e.X > colBeginPos And e.X < colEndPos And e.Y > rowBeginPos And e.Y < rowEndPos Then
                 myCmbBox.Visible = True
+                RemoveHandler myCmbBox.SelectedIndexChanged, AddressOf FillEditBox
                 AddHandler myCmbBox.SelectedIndexChanged, AddressOf FillEditBox
             Else
                 myCmbBox.Visible = False

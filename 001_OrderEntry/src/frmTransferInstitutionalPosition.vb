@@ -89,7 +89,7 @@ Public Class frmTransferInstitutionalPosition
 
     ''' <summary>
     ''' Order matters: ValidateScreenData fills mstrFieldValues, which CheckValues then reads.
-    ''' Exceptions are only logged, so the user sees no message.
+    ''' Exceptions are logged and shown to the user.
     ''' </summary>
     Private Sub btnTransferPosition_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTransferPosition.Click
         Dim lobjRecordHelper As RecordHelper
@@ -115,6 +115,7 @@ Public Class frmTransferInstitutionalPosition
             End If
         Catch ex As Exception
             WriteLog("PlaceInstitituon.btnPlaceOrder_Click " & ex.Message)
+            MyMessage.Show(ex.Message, g_LTPRT_Title, Text, CustomDialogIcons.StopSign)
         End Try
     End Sub
 

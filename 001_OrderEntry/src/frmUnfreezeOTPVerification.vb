@@ -63,7 +63,7 @@ Public Class frmUnfreezeOTPVerification
             Logger.WriteLog(FixedParts.except & sMessage)
             If iStatus = 0 Then
                 ' lstResponse gets the message only on status 0 and is cleared on other statuses;
-                ' after an exception it keeps its earlier value.
+                ' after an exception it is cleared as well.
                 lstResponse = sMessage
             Else
                 lstResponse = StringConstants.EMPTY_STRING
@@ -79,6 +79,8 @@ Public Class frmUnfreezeOTPVerification
             End If
         Catch ex As Exception
             Logger.WriteLog(FixedParts.params & ex.Message)
+            lstResponse = StringConstants.EMPTY_STRING
+            ShowMessage(Me, ex.Message, StringConstants.APPLICATION_TITLE, Me.Text, MessageBoxIcon.Warning)
         End Try
 
         ' Reached after status 0, any status other than 1, or an exception; only status 1 keeps

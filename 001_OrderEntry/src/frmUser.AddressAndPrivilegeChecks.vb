@@ -212,7 +212,7 @@ Public Partial Class frmUser
             Case fn.One
                 Text = fn.TEXT_HOME
             Case fn.LETTER_OFFICE
-                Text = fn.TEXT_OFFICE_ADDRESS
+                Text = fn.TEXT_OFFICE
             Case fn.LETTER_SECONDARY
                 Text = fn.TEXT_SECONDARY
             Case fn.LETTER_OTHER

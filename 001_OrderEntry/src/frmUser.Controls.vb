@@ -221,7 +221,7 @@ Partial Public Class frmUser
     Friend WithEvents grdAddress As New ListView
     Friend WithEvents grpClient As New GUI.cmpGroupBox
     Friend WithEvents grpUserAddDetails As New GUI.cmpGroupBox
-    Friend WithEvents lstUser As New ListBox
+    Friend WithEvents lstUser As New ListView
     Friend WithEvents pnlMenu As New GUI.cmpPanel
     Friend WithEvents pnlUser As New GUI.cmpPanel
     Friend WithEvents rbAllowed As New GUI.cmpRadioButton

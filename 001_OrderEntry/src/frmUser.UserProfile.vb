@@ -444,8 +444,8 @@ Partial Public Class frmUser
                 End If
                 markToMarket.LoginId = Me.backOfficeLoginId
                 markToMarket.BackofficeId = Me.backOfficeId
-                Me.AcceptButton = markToMarket.GetAcceptButton
             End If
+            Me.AcceptButton = markToMarket.GetAcceptButton
             loadMarkToMarketTab = False
         ElseIf tabUserConfiguration.SelectedTab Is UserProfileTab Then
             ' When there are StarOne rights, or when no user is chosen (both ids are Nothing), the
@@ -513,7 +513,7 @@ Partial Public Class frmUser
         ' that index.
         If _RecordHelper.numberOfRecords > ROW_DATA_START Then
             Dim numUsers As Integer = _RecordHelper.numberOfRecords
-            _ListView = New ListView
+            _ListView = lstUser
             Dim Id As String
             Dim firstName As String
             Dim lastName As String
@@ -536,6 +536,7 @@ Partial Public Class frmUser
                 _ListView.Items.Add(New lvUserItem(Id, firstName, lastName, Status, loginId, backOfficeId, mtmADMIN))
             Next
         End If
+        lstUser.ResumeLayout()
     End Sub
 
     Private Sub GetMTMAdmin()
@@ -553,7 +554,7 @@ Partial Public Class frmUser
         ' A reply counts as success only when its first character equals MTM_ADMIN_SUCCESS. The
         ' administrator is the part between the first and second "|". If the request threw an
         ' exception, data stays Nothing and the text is left unchanged.
-        If Not data Is Nothing AndAlso data.Substring(0, 1) = MTM_ADMIN_SUCCESS Then
+        If Not data Is Nothing AndAlso data.Length > 0 AndAlso data.Substring(0, 1) = MTM_ADMIN_SUCCESS Then
             If Not data Is Nothing Then
                 txtPortfolioPreferenceMTM.Text = data.Split("|"c)(1)
             End If

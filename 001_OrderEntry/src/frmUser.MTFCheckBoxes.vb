@@ -290,19 +290,19 @@ Partial Public Class frmUser
             ' The same Double-to-Long conversion and Tag limits as in the MTF handlers apply here,
             ' so PTST Tags must also stay distinct and below 63.
             ValDepositPreference_PTST += 2 ^ CLng(BE_PTST.Tag)
-            txtValDepositPreference_MTF.Text = ValDepositPreference_PTST
+            txtValDepositPreference_PTST.Text = ValDepositPreference_PTST
         Else
             ValDepositPreference_PTST -= 2 ^ CLng(BE_PTST.Tag)
-            txtValDepositPreference_MTF.Text = ValDepositPreference_PTST
+            txtValDepositPreference_PTST.Text = ValDepositPreference_PTST
         End If
     End Sub
     Private Sub BT_PTST_CheckedChanged(ByVal e As Object, ByVal m As System.EventArgs)
         If BT_PTST.Checked Then
             ValDepositPreference_PTST += 2 ^ CLng(BT_PTST.Tag)
-            txtValDepositPreference_MTF.Text = ValDepositPreference_PTST
+            txtValDepositPreference_PTST.Text = ValDepositPreference_PTST
         Else
             ValDepositPreference_PTST -= 2 ^ CLng(BT_PTST.Tag)
-            txtValDepositPreference_MTF.Text = ValDepositPreference_PTST
+            txtValDepositPreference_PTST.Text = ValDepositPreference_PTST
         End If
     End Sub
 

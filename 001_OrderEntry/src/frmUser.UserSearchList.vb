@@ -121,9 +121,9 @@ Partial Public Class frmUser
         End Try
 
         ' A reply is a failure when it starts with the error delimiter or carries the
-        ' invalid-command code at positions 2 to 5. Both tests need the reply to be at least six
-        ' characters long.
-        If strData.Substring(0, 1) <> ERR_DELIMITER And strData.Substring(2, 4).ToUpper <> UI_INVALID_COMMAND Then
+        ' invalid-command code at positions 2 to 5. The second test needs the reply to be at least
+        ' six characters long.
+        If strData.Substring(0, 1) <> ERR_DELIMITER AndAlso strData.Substring(2, 4).ToUpper <> UI_INVALID_COMMAND Then
             ' A success reply without the count delimiter changes nothing, so the previous results
             ' stay listed.
             If strData.Contains(UserConstants.SERVLET_USER_SEARCH_CNT_DELIMT) = True Then
@@ -193,11 +193,11 @@ Partial Public Class frmUser
                     ' Once MTF and PTST are present, margin and delivery are assumed present too;
                     ' a missing one would fail on ToString.
                     If (m_objReadBean.getFieldByName(3, UserBean.f_MTFProductPref) IsNot Nothing AndAlso m_objReadBean.getFieldByName(3, UserBean.f_PTSTProductPref) IsNot Nothing) Then
-                        SetDepositPrefPermissionsControls(m_objReadBean.getFieldByName(3, UserBean.f_MarginProductPref).ToString(), m_objReadBean.getFieldByName(3, UserBean.f_DeliveryProductPref).ToString(), m_objReadBean.getFieldByName(3, UserBean.f_MTFProductPref).ToString(), m_objReadBean.getFieldByName(3, UserBean.f_PTSTProductPref).ToString())
                         ValDepositPreference = CLng(m_objReadBean.getFieldByName(3, UserBean.f_MarginProductPref))
                         ValDepositPreference_Del = CLng(m_objReadBean.getFieldByName(3, UserBean.f_DeliveryProductPref))
                         ValDepositPreference_MTF = CLng(m_objReadBean.getFieldByName(3, UserBean.f_MTFProductPref))
                         ValDepositPreference_PTST = CLng(m_objReadBean.getFieldByName(3, UserBean.f_PTSTProductPref))
+                        SetDepositPrefPermissionsControls(m_objReadBean.getFieldByName(3, UserBean.f_MarginProductPref).ToString(), m_objReadBean.getFieldByName(3, UserBean.f_DeliveryProductPref).ToString(), m_objReadBean.getFieldByName(3, UserBean.f_MTFProductPref).ToString(), m_objReadBean.getFieldByName(3, UserBean.f_PTSTProductPref).ToString())
                     End If
                 End If
             End If

@@ -288,12 +288,12 @@ Partial Public Class frmContract
             End Try
 
             ' The first character is the error flag, and characters 2 to 5 are checked for the
-            ' no-records text. And evaluates both sides, so the response needs at least six
-            ' characters; a shorter or blank response (blank when the call above threw) raises in
-            ' Substring and is logged by the outer Catch. On success the branch id column name is
+            ' no-records text, which needs at least six characters; a shorter response without the
+            ' flag or a blank one (blank when the call above threw) raises in Substring and is
+            ' logged by the outer Catch. On success the branch id column name is
             ' inserted just before the first ENDGROUP, so the header row gains that column before
             ' RecordHelper parses it.
-            If strError.Substring(0, 1) <> Constants.NSEContractBean.SERVLET_RESPONSE_ERROR_TRUE And strError.Substring(2, 4).ToUpper <> Constants.Messages.NO_RECORDS_FOUND Then
+            If strError.Substring(0, 1) <> Constants.NSEContractBean.SERVLET_RESPONSE_ERROR_TRUE AndAlso strError.Substring(2, 4).ToUpper <> Constants.Messages.NO_RECORDS_FOUND Then
 
                 ''Adding Branch Information before Sending to RecordHelper
 

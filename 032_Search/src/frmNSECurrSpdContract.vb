@@ -313,10 +313,10 @@ Public Class frmNSECurrSpdContract
             End Try
 
             ' The first character is checked for the message tag and characters 2 to 5,
-            ' upper-cased, for the no-record marker. A reply shorter than 6 characters, or the
-            ' empty string left when the server call threw, makes Substring throw; the outer Catch
-            ' only logs that.
-            If strResult.Substring(0, 1) <> Constants.General.MESSAGE_TAG And strResult.Substring(2, 4).ToUpper() <> Constants.General.NO_RECORD_FOUND Then
+            ' upper-cased, for the no-record marker. A reply shorter than 6 characters without the
+            ' tag, or the empty string left when the server call threw, makes Substring throw; the
+            ' outer Catch only logs that.
+            If strResult.Substring(0, 1) <> Constants.General.MESSAGE_TAG AndAlso strResult.Substring(2, 4).ToUpper() <> Constants.General.NO_RECORD_FOUND Then
 
                Dim strComplete As String
                Dim rcdHl As RecordHelper

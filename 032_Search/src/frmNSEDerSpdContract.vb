@@ -239,9 +239,9 @@ Public Class frmNSEDerSpdContract : Inherits GUI.cmpForm
                 Cursor = Cursors.Default
             End Try
 
-            ' A response shorter than six characters makes Substring(2, 4) throw; the outer Catch
-            ' logs that and no list or message is shown.
-            If strSearchData.Substring(0, 1) <> My.Resources.StringTable.ErrorPrefix() And strSearchData.Substring(2, 4).ToUpper() <> My.Resources.StringTable.ResponseMarker() Then
+            ' A response shorter than six characters without the error prefix makes Substring(2, 4)
+            ' throw; the outer Catch logs that and no list or message is shown.
+            If strSearchData.Substring(0, 1) <> My.Resources.StringTable.ErrorPrefix() AndAlso strSearchData.Substring(2, 4).ToUpper() <> My.Resources.StringTable.ResponseMarker() Then
                 ' The response is rebuilt as the text up to the first RecordDelimiter, then
                 ' InsertedHeader, then the rest from that delimiter on. If the delimiter is
                 ' absent, IndexOf gives -1, Substring throws, and the outer Catch only logs it.

@@ -57,9 +57,8 @@ Partial Public Class frmUserAlerts
                     ' therefore joins directly onto the detail column list and ends with no
                     ' trailing separator.
                     strScriplimit.Append(Constants.localDB.RECORD_SEPARATOR)
-                    ' currentscrip starts at 0, so the first row writes the alert-level block
-                    ' unless its price type is 0.
-                    If currentscrip <> drObj.Item(Constants.localDB.ALERT_DETAIL_COLUMNS.PRICE_TYPE) Then
+                    ' Only the first row writes the alert-level block.
+                    If intLoopCounter = 0 Then
                         currentscrip = drObj.Item(Constants.localDB.ALERT_DETAIL_COLUMNS.PRICE_TYPE)
                         ' The alert-level row is 28 positional fields, and the same positional
                         ' rule holds here.
@@ -186,7 +185,11 @@ Partial Public Class frmUserAlerts
                 Logger.WriteLog(Constants.localDB.ERROR_ID_1_FROM_DB & ex.Message)
             Finally
                 If da IsNot Nothing Then
+                    da.Dispose()
                     da = Nothing
+                End If
+                If cmdToExecute IsNot Nothing Then
+                    cmdToExecute.Dispose()
                 End If
                 If obj IsNot Nothing Then
                     obj = Nothing

@@ -448,8 +448,8 @@ Partial Public Class frmUserAlerts
 
     ''' <summary>
     ''' Handler for a criterion check box. It finds that criterion's fields in the chosen trigger's
-    ''' panel by name prefix, compared case-insensitively, and enables or disables them with the
-    ''' box.
+    ''' panel by name prefix, compared case-insensitively, leaving out the change controls such as
+    ''' cmbLtpChg, and enables or disables them with the box.
     ''' </summary>
     Private Sub ExpandCollapsePanel(ByVal sender As Object, ByVal e As EventArgs)
         If sender.GetType.ToString.ToUpper = Constants.General.TYPE_CHECK_BOX.ToUpper Then
@@ -463,7 +463,8 @@ Partial Public Class frmUserAlerts
                 tmp = (OLAlertPanel())
             End If
             For Each c As Control In tmp.Controls
-                If c.Name.ToUpper.Substring(3).StartsWith(CType(sender, Control).Name.Substring(3).ToUpper) Then
+                If c.Name.ToUpper.Substring(3).StartsWith(CType(sender, Control).Name.Substring(3).ToUpper) AndAlso _
+                        Not c.Name.ToUpper.Substring(3).StartsWith(CType(sender, Control).Name.Substring(3).ToUpper & "CHG") Then
                     If c.GetType.ToString.ToUpper = Constants.General.TYPE_COMBO_BOX.ToUpper Then
                         ' Unticking clears the value before disabling, so ticking again starts
                         ' empty. Ticking only enables and restores nothing.

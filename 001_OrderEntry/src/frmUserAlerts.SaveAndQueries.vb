@@ -89,9 +89,11 @@ Partial Public Class frmUserAlerts
         For Each ctrlObjects As Control In objPnls.Controls
             ' Controls are paired with the checkbox by name after the first three characters,
             ' compared case-insensitively. For example, chkLTP gives "LTP" and enables cmbLtp and
-            ' txtLtp, and also every control whose name continues past that, such as cmbLtpChg.
+            ' txtLtp, and also controls whose name continues past that, except the change controls
+            ' such as cmbLtpChg.
             ' Every name here must be at least three characters long, or Substring throws.
-            If ctrlObjects.Name.ToUpper.Substring(3).StartsWith(sender.Name.Substring(3).ToUpper) Then
+            If ctrlObjects.Name.ToUpper.Substring(3).StartsWith(sender.Name.Substring(3).ToUpper) AndAlso _
+                    Not ctrlObjects.Name.ToUpper.Substring(3).StartsWith(sender.Name.Substring(3).ToUpper & "CHG") Then
                 If ctrlObjects.GetType().ToString().ToUpper() = Constants.General.TYPE_COMBO_BOX.ToUpper Then
                     If e = False Then CType(ctrlObjects, ComboBox).SelectedIndex = -1
                     ctrlObjects.Enabled = e
@@ -293,6 +295,7 @@ Partial Public Class frmUserAlerts
                 Next
             Catch ex As Exception
                 Logger.WriteLog(General_OLD.fn.LogInsertAlertError() & ex.Message)
+                Throw
             Finally
                 If sqcAddAlerts IsNot Nothing Then sqcAddAlerts = Nothing
             End Try
@@ -354,6 +357,7 @@ Partial Public Class frmUserAlerts
 
         Catch ex As Exception
             Logger.WriteLog(General_OLD.fn.LogAlertQueryError())
+            Throw
         End Try
 
         Return sbInsert.ToString

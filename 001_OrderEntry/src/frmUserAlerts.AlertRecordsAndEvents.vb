@@ -101,7 +101,7 @@ Partial Public Class frmUserAlerts
                         ' as a skipped row.
                         Dim sbInsertQueryNull As New StringBuilder()
                         Try
-                            sbInsertQueryNull.Append(SQLITE_TABLE_DATA & DbConstants.UserAlertBean.TABLE_NAME)
+                            sbInsertQueryNull.Append(SQLITE_TABLE_DATA & DbConstants.UserAlertDetailBean.TABLE_NAME)
                             sbInsertQueryNull.Append(SQLITE_COLUMN & i)
                             sbInsertQueryNull.Append(SQLITE_VALUES & _lngAlertId)
                             objCommand.CommandText = sbInsertQueryNull.ToString()
@@ -116,6 +116,7 @@ Partial Public Class frmUserAlerts
                 Logger.WriteLog(LOG_TEXT_SAVE_ALERT_EXCEPTION & ex.Message)
             Finally
                 If objCommand IsNot Nothing Then
+                    objCommand.Dispose()
                     objCommand = Nothing
                 End If
             End Try
@@ -244,7 +245,7 @@ Partial Public Class frmUserAlerts
                 strText = ctrl.Text.Trim
                 ' Blank text boxes still write an empty string, which clears any earlier value in
                 ' that field.
-                If ctrl.Text.Trim.Length > 0 Then
+                If ctrl.Text.Trim.Length > 0 AndAlso IsNumeric(ctrl.Text.Trim) Then
                     If CType(ctrl, TextBox).Tag = AMOUNT_TAG Then
                         strText = ctrl.Text.Trim * AMOUNT_FACTOR
                     ElseIf CType(ctrl, TextBox).Tag = PERCENTAGE_TAG Then
@@ -488,11 +489,13 @@ Partial Public Class frmUserAlerts
     End Sub
 
     ''' <summary>
-    ''' Every key press is suppressed at KeyDown.
+    ''' Key presses other than digits and Backspace are suppressed at KeyDown.
     ''' </summary>
     Private Sub _txtValues_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
-        e.Handled = True
-        e.SuppressKeyPress = True
+        If Not ((e.KeyValue >= Keys.D0 AndAlso e.KeyValue <= Keys.D9) OrElse e.KeyValue = Keys.Back OrElse (e.KeyValue >= Keys.NumPad0 AndAlso e.KeyValue <= Keys.NumPad9)) Then
+            e.Handled = True
+            e.SuppressKeyPress = True
+        End If
     End Sub
 
     Private Sub _txtValues_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)

@@ -269,7 +269,7 @@ Partial Public Class frmUserAlerts
         End Try
     End Sub
 
-    Private Sub rbtnEquity_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Closing
+    Private Sub rbtnEquity_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles rbtnEquity.CheckedChanged, rbtnIndex.CheckedChanged
         If rbtnEquity.Checked = True Then
             grpEquity.Visible = True
             pnlScript.Visible = True

@@ -126,7 +126,7 @@ Partial Public Class frmUserDeposit
                             DirectCast(txtAmount2Q(lv_currentIndex), Control).Focus()
                         End If
                         Exit Sub
-                    ElseIf (Not (DirectCast(txtAmount1Q(lv_currentIndex), TextBox).Text.Trim = 0) And DirectCast(txtAmount2Q(lv_currentIndex), TextBox).Text.Trim = MessageConstants.EMPTY) Then
+                    ElseIf (DirectCast(txtAmount2Q(lv_currentIndex), TextBox).Text.Trim = MessageConstants.EMPTY AndAlso Not (DirectCast(txtAmount1Q(lv_currentIndex), TextBox).Text.Trim = 0)) Then
                         MyMessage.Show(MessageConstants.ENTER_BOTH_FIELDS, gstrMyTitle, Me.Text, CustomDialogIcons.MSG_ICON_STOP)
                         If (DirectCast(txtAmount2Q(lv_currentIndex), TextBox).Text.Trim = MessageConstants.EMPTY) Then
                             DirectCast(txtAmount2Q(lv_currentIndex), Control).Focus()

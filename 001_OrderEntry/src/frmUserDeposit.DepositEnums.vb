@@ -137,14 +137,15 @@ Partial Public Class frmUserDeposit
         End If
 
         ' In-stock net value is (rate + txtStockSynSch) * margin when chkEligible is ticked, else
-        ' margin * rate. For example, 100, 10 and 0.5 give 55.
+        ' margin * rate. For example, 100, 10 and 0.5 give 55. A margin of 0 or 100 leaves it as
+        ' it is.
         If Decimal.TryParse(CType(txtMarketValue(currentIndex), GUI.cmpTextbox).Text.Trim, cellDecision) And _
                Decimal.TryParse(CType(mrgStockNetValue(currentIndex), GUI.cmpTextbox).Text.Trim, cellDecision) Then
 
             If (CType(chkEligible(currentIndex), GUI.cmpCheckbox).Checked = True) And (CType(txtStockSynSch(currentIndex), cmpTextbox).Text.Trim <> Constants.General.EMPTY_STRING) Then
 
-                If (CType(mrgStockNetValue(currentIndex), GUI.cmpTextbox).Text <> Constants.General.EMPTY_STRING) Or _
-               (CType(mrgStockNetValue(currentIndex), GUI.cmpTextbox).Text <> Constants.General.ZERO) Or _
+                If (CType(mrgStockNetValue(currentIndex), GUI.cmpTextbox).Text <> Constants.General.EMPTY_STRING) AndAlso _
+               (CType(mrgStockNetValue(currentIndex), GUI.cmpTextbox).Text <> Constants.General.ZERO) AndAlso _
                (CType(mrgStockNetValue(currentIndex), GUI.cmpTextbox).Text <> Constants.General.ONE_ZERO_ZERO) Then
                     CType(txtStockInStockNetValue(currentIndex), GUI.cmpTextbox).Text = Constants.General.EMPTY_STRING
                     mcsNetValue = (stockRate + CType(txtStockSynSch(currentIndex), cmpTextbox).Text) * CType(mrgStockNetValue(currentIndex), GUI.cmpTextbox).Text
@@ -152,8 +153,8 @@ Partial Public Class frmUserDeposit
                 End If
 
             Else
-                If (CType(mrgStockNetValue(currentIndex), GUI.cmpTextbox).Text <> Constants.General.EMPTY_STRING) Or _
-                            (CType(mrgStockNetValue(currentIndex), GUI.cmpTextbox).Text <> Constants.General.ZERO) Or _
+                If (CType(mrgStockNetValue(currentIndex), GUI.cmpTextbox).Text <> Constants.General.EMPTY_STRING) AndAlso _
+                            (CType(mrgStockNetValue(currentIndex), GUI.cmpTextbox).Text <> Constants.General.ZERO) AndAlso _
                             (CType(mrgStockNetValue(currentIndex), GUI.cmpTextbox).Text <> Constants.General.ONE_ZERO_ZERO) Then
                     CType(txtStockInStockNetValue(currentIndex), GUI.cmpTextbox).Text = Constants.General.EMPTY_STRING
                     mcsNetValue = CType(mrgStockNetValue(currentIndex), GUI.cmpTextbox).Text * stockRate
@@ -191,7 +192,8 @@ Partial Public Class frmUserDeposit
         ' Adds the pledged amount, rounded to 2 places, times the current rate to cash. For
         ' example, 88 + 20 * 0.8 gives 104.
         If Decimal.TryParse(CType(txtMarketValue(currentIndex), GUI.cmpTextbox).Text.Trim, cellDecision) And _
-                  Decimal.TryParse(CType(txtStockPLeging(currentIndex), GUI.cmpTextbox).Text.Trim, cellDecision) Then
+                  Decimal.TryParse(CType(txtStockPLeging(currentIndex), GUI.cmpTextbox).Text.Trim, cellDecision) And _
+                  Decimal.TryParse(CType(txtStockCurrentRate(currentIndex), GUI.cmpTextbox).Text.Trim, cellDecision) Then
 
             If (CType(chkStockPLeging(currentIndex), GUI.cmpCheckbox).Checked = True) And (CType(txtStockPLeging(currentIndex), GUI.cmpTextbox).Text.Trim <> Constants.General.EMPTY_STRING) Then
 
@@ -207,7 +209,8 @@ Partial Public Class frmUserDeposit
         ' Adds the fake-trade amount times the current rate to cash, the same way as the pledge
         ' above.
         If Decimal.TryParse(CType(txtMarketValue(currentIndex), GUI.cmpTextbox).Text.Trim, cellDecision) And _
-           Decimal.TryParse(CType(txtStockFakeTrade(currentIndex), GUI.cmpTextbox).Text.Trim, cellDecision) Then
+           Decimal.TryParse(CType(txtStockFakeTrade(currentIndex), GUI.cmpTextbox).Text.Trim, cellDecision) And _
+           Decimal.TryParse(CType(txtStockCurrentRate(currentIndex), GUI.cmpTextbox).Text.Trim, cellDecision) Then
 
             If (CType(chkEligibleShortSilentFT(currentIndex), GUI.cmpCheckbox).Checked = True) And (CType(txtStockFakeTrade(currentIndex), GUI.cmpTextbox).Text.Trim <> Constants.General.EMPTY_STRING) Then
 
@@ -223,7 +226,8 @@ Partial Public Class frmUserDeposit
         ' cash above and in-stock net value here. This block depends on the in-stock value already
         ' being rebuilt earlier.
         If Decimal.TryParse(CType(txtMarketValue(currentIndex), GUI.cmpTextbox).Text.Trim, cellDecision) And _
-           Decimal.TryParse(CType(txtStockPLeging(currentIndex), GUI.cmpTextbox).Text.Trim, cellDecision) Then
+           Decimal.TryParse(CType(txtStockPLeging(currentIndex), GUI.cmpTextbox).Text.Trim, cellDecision) And _
+           Decimal.TryParse(CType(mrgStockNetValue(currentIndex), GUI.cmpTextbox).Text.Trim, cellDecision) Then
 
             If (CType(chkEligibleLongSilentFT(currentIndex), GUI.cmpCheckbox).Checked = True) And (CType(txtStockPLeging(currentIndex), GUI.cmpTextbox).Text.Trim <> Constants.General.EMPTY_STRING) Then
 
@@ -240,7 +244,8 @@ Partial Public Class frmUserDeposit
         ' Adds fake-trade amount times margin to in-stock net value. For example, 55 + 10 * 0.5
         ' gives 60.
         If Decimal.TryParse(CType(txtMarketValue(currentIndex), GUI.cmpTextbox).Text.Trim, cellDecision) And _
-           Decimal.TryParse(CType(txtStockFakeTrade(currentIndex), GUI.cmpTextbox).Text.Trim, cellDecision) Then
+           Decimal.TryParse(CType(txtStockFakeTrade(currentIndex), GUI.cmpTextbox).Text.Trim, cellDecision) And _
+           Decimal.TryParse(CType(mrgStockNetValue(currentIndex), GUI.cmpTextbox).Text.Trim, cellDecision) Then
 
             If (CType(chkEligibleSellSilentPledge(currentIndex), GUI.cmpCheckbox).Checked = True) And (CType(txtStockFakeTrade(currentIndex), GUI.cmpTextbox).Text.Trim <> Constants.General.EMPTY_STRING) Then
 

@@ -541,6 +541,11 @@ Public Class frmUserExchangeIdentifier
 
     End Sub
 
+    Private Sub frmUserExchangeIdentifier_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        tmrDateTime.Stop()
+        tmrDateTime.Dispose()
+    End Sub
+
     ''' <summary>
     ''' Population Group Fields(UserId,Exchange,Market,Segment,NnfExchangeID,TraderId,BrokerId)
     ''' With data.
@@ -633,48 +638,48 @@ Public Class frmUserExchangeIdentifier
                     Dim segmentLength As Int16 = 3
 
                     ' NCDEX split uses fixed offsets: vendor 0-2, BrCode 3-5, terminal 6-8,
-                    ' pincode 9-14. A 15-character id fills all four, and the program code is left
-                    ' empty.
+                    ' zero at 9, pincode 10-15. A 16-character id fills all four, and the program
+                    ' code is left empty.
                     txtVenderCode.Text = NnfExchangeID.Substring(0, 3)
                     txtBrCode.Text = NnfExchangeID.Substring(3, segmentLength)
                     txtTerminalID.Text = NnfExchangeID.Substring(3 + segmentLength, 3)
                     txtPrgCode.Text = Constants.General.NONE
-                    txtPincode.Text = NnfExchangeID.Substring(3 + segmentLength + 3, 6)
+                    txtPincode.Text = NnfExchangeID.Substring(3 + segmentLength + 3 + 1, 6)
 
                 Else
                     If cmbExchange.Text = Constants.General.EX_ZALVITRO OrElse cmbExchange.Text = Constants.General.EX_USE Then
 
-                        Dim terminalId As Int16
+                        Dim vendorLength As Int16
 
-                        ' ZALVITRO and USE split: pincode 0-5, 4-digit BrCode 6-9, vendor 10-12,
-                        ' program code 13, and the terminal is everything after. For example, a
-                        ' 17-character id gives a 3-character terminal.
+                        ' ZALVITRO and USE split: pincode 0-5, 4-digit BrCode 6-9, terminal 10-12,
+                        ' program code 13, and the vendor code is everything after. For example, a
+                        ' 17-character id gives a 3-character vendor code.
                         txtPincode.Text = NnfExchangeID.Substring(0, 6)
                         txtBrCode.Text = NnfExchangeID.Substring(6, 4)
-                        txtVenderCode.Text = NnfExchangeID.Substring(10, 3)
+                        txtTerminalID.Text = NnfExchangeID.Substring(10, 3)
                         txtPrgCode.Text = NnfExchangeID.Substring(13, 1)
                         ' An id shorter than 14 characters makes this length negative or makes an
                         ' earlier Substring run past the end. The exception is caught below, and
                         ' any fields already set keep their new values.
-                        terminalId = (NnfExchangeID.Length) - (14)
-                        txtTerminalID.Text = NnfExchangeID.Substring(14, terminalId)
+                        vendorLength = (NnfExchangeID.Length) - (14)
+                        txtVenderCode.Text = NnfExchangeID.Substring(14, vendorLength)
 
                     Else
 
                         Dim segmentLength As Int16 = 3
                         Const pincodeLength As Int16 = 3
                         Const NoOfProgramCode As Int16 = 1
-                        Dim terminalLength As Int16
+                        Dim vendorLength As Int16
 
-                        ' Other exchanges use a 3-digit BrCode: pincode 0-5, BrCode 6-8, vendor
-                        ' 9-11, program code 12, and the terminal runs from 13 to the end. A
-                        ' 16-character id gives a 3-character terminal.
+                        ' Other exchanges use a 3-digit BrCode: pincode 0-5, BrCode 6-8, terminal
+                        ' 9-11, program code 12, and the vendor code runs from 13 to the end. A
+                        ' 16-character id gives a 3-character vendor code.
                         txtPincode.Text = NnfExchangeID.Substring(0, 6)
                         txtBrCode.Text = NnfExchangeID.Substring(6, segmentLength)
-                        txtVenderCode.Text = NnfExchangeID.Substring(6 + segmentLength, pincodeLength)
+                        txtTerminalID.Text = NnfExchangeID.Substring(6 + segmentLength, pincodeLength)
                         txtPrgCode.Text = NnfExchangeID.Substring(6 + segmentLength + pincodeLength, NoOfProgramCode)
-                        terminalLength = NnfExchangeID.Length - (6 + segmentLength + pincodeLength + NoOfProgramCode)
-                        txtTerminalID.Text = NnfExchangeID.Substring(6 + segmentLength + pincodeLength + NoOfProgramCode, terminalLength)
+                        vendorLength = NnfExchangeID.Length - (6 + segmentLength + pincodeLength + NoOfProgramCode)
+                        txtVenderCode.Text = NnfExchangeID.Substring(6 + segmentLength + pincodeLength + NoOfProgramCode, vendorLength)
 
                     End If
                 End If
@@ -813,10 +818,10 @@ Public Class frmUserExchangeIdentifier
             txtVenderCode.Text = Constants.General.NCDEX_VENDOR_CODE
             txtPrgCode.Text = Constants.General.PROGRAM_CODE_ZERO
         End If
-        ' BrCode is cleared on every exchange change. Its MaxLength is 4 only for ZALVITRO and 3 for
-        ' all others.
+        ' BrCode is cleared on every exchange change. Its MaxLength is 4 for ZALVITRO and USE and 3
+        ' for all others.
         txtBrCode.Text = Constants.General.NONE
-        If cmbExchange.Text = Constants.General.EX_ZALVITRO Then
+        If cmbExchange.Text = Constants.General.EX_ZALVITRO OrElse cmbExchange.Text = Constants.General.EX_USE Then
             txtBrCode.MaxLength = 4
         Else
             txtBrCode.MaxLength = 3
@@ -889,6 +894,8 @@ Public Class frmUserExchangeIdentifier
                 Me.Cursor = Cursors.Default
 
             Catch ex As Exception
+                Me.Cursor = Cursors.Default
+                MyMessage.Show(ex.Message, gstrMyTitle, MyBase.Text, CustomDialogIcons.Error)
                 m_objRecord = Nothing
                 EditMode(False)
             End Try

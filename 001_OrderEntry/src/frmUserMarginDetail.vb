@@ -140,7 +140,7 @@ Public Class frmUserMarginDetail
                 strTmp = s.Split("~"c)
                 If strTmp.Length > 0 Then
                     strField = strTmp(0).Split("|"c)
-                    If strField.Length >= 2 Then
+                    If strField.Length >= 3 Then
                         ' The third "|" field of the first record is the count of summary records,
                         ' and every split point below depends on it.
                         strRecordCount = CInt(strField(2))
@@ -207,8 +207,9 @@ Public Class frmUserMarginDetail
     Private Shared Function JoinString(ByRef pstrRecords() As String, ByVal delimiter As String, ByVal pintStartIndex As Integer, ByVal pintEndIndex As Integer) As String
         Dim strTempMessage As New System.Text.StringBuilder
         Dim intCnt As Integer
-        ' The end index is inclusive. If the start is past the end, the result is an empty string.
-        If pstrRecords.Length >= pintEndIndex Then
+        ' The end index is inclusive. If the start is past the end, or the end is past the last
+        ' record, the result is an empty string.
+        If pstrRecords.Length > pintEndIndex Then
             For intCnt = pintStartIndex To pintEndIndex
                 If (strTempMessage.Length > 0) Then
                     strTempMessage.Append(delimiter)

@@ -215,7 +215,7 @@ Public Class frmUserPrefExch
         Dim retStatus As Integer = RecordHelper.getField(0, 0)
 
         Dim msgValue As String = RecordHelper.getField(0, 1)
-        msgValue.Trim()
+        If msgValue IsNot Nothing Then msgValue = msgValue.Trim()
         'Status 0- successfull, 1 - error
         If Not (msgValue = Nothing OrElse msgValue = Constants.General.EMPTY) Then
             ' Any non-empty reply message is shown with the Information icon, whatever status came

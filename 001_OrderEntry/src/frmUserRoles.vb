@@ -556,10 +556,10 @@ Public Class frmUserRoles
             EnableDisableGetRoleActions(False)
             txtRoleName.Enabled = False
             lstActions.Enabled = False
+            btnEditRole.Enabled = True
         End If
         ' Clearing the selection makes the next Details or Delete ask for a fresh selection.
         lstRoles.SelectedItems.Clear()
-        btnEditRole.Enabled = True
         Me.Cursor = Cursors.Default
     End Sub
     'adds or edits a role by making server call
@@ -1066,9 +1066,9 @@ Public Class frmUserRoles
                 End If
                 pnlSaveCancel.Visible = True
                 pnlAddRemove.Visible = True
+                btnSaveUserRoles.Enabled = True
             End If
             btnCancelUserRoles.Enabled = True
-            btnSaveUserRoles.Enabled = True
             EnableDisableSaveCancelUserButtons(True)
             lstUserRoles.Enabled = True
             txtUserRole.Enabled = True
@@ -1439,6 +1439,7 @@ Public Class frmUserRoles
         ' Both lists are emptied after every save, successful or not, so a fresh fetch is needed
         ' to see the stored state.
         EnableDisableDisAllowUserAction()
+        btnSaveUserActions.Enabled = False
     End Sub
     'Cancels the user action changes
     Private Sub btnCancelSaveUserActions_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancelUserActions.Click

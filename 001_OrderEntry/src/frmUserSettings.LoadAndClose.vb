@@ -119,7 +119,7 @@ Partial Class frmUserSettings
         End If
 
         chkbrcGeneralColor.Checked = False
-        cmbStartupExchange.Text = GetCurrentExchange = fn.StrDefault
+        cmbStartupExchange.Text = GetCurrentExchange
         chcDefaultOrderType.Checked = gblnAlwaysDefaultOrderType
         chkClearDefaultQtyPrice.Checked = gblnCCDefaultsPriceQty
         chkConfirmationMsg.Checked = gblnDisplayConfirmationMsg

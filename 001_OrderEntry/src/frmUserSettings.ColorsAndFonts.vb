@@ -37,6 +37,7 @@ Partial Public Class frmUserSettings
             txtArbitrageOrderVol.Enabled = True
         ElseIf cmbArbitrageOrderVolType.Text = Constants.General.ARBITRAGE_ORDERVOLUME_TYPE_MINOFBUYSELL Then
             lblArbitrageOrderVol.Visible = False
+            txtArbitrageOrderVol.Enabled = False
             txtArbitrageOrderVol.Text = fn.Blank()
         End If
     End Sub
@@ -419,8 +420,8 @@ Partial Public Class frmUserSettings
             reader = New StreamReader(strColorUserSettings)
             ' Only the first line is read; the whole record is kept on that one line.
             Dim latestrecord = reader.ReadLine
-            ' A blank first line falls back to the built-in default record.
-            If latestrecord.Trim = fn.Blank() Then
+            ' A missing or blank first line falls back to the built-in default record.
+            If latestrecord Is Nothing OrElse latestrecord.Trim = fn.Blank() Then
                 latestrecord = fn.DefaultColorSettings()
             End If
             g_recHelperDefaultColor = Nothing

@@ -271,8 +271,8 @@ Partial Public Class frmUserSettings
     Private Function SaveOrdSettingsToComboBox(ByVal pstrKey As String) As Boolean
 
         Try
-            ' This is the only path that returns False. After an exception is logged the method
-            ' still returns True, so the result does not report a failed save.
+            ' Returns False for GENERAL_STR and after an exception is logged, so the result
+            ' reports a failed save.
             If pstrKey = Constants.General.GENERAL_STR Then Return False ' we may not need it
             Dim tmpExchange As String = Constants.General.GENERAL_STR
             Dim tmpMarketType As String = Constants.General.GENERAL_STR
@@ -288,7 +288,7 @@ Partial Public Class frmUserSettings
             ' and a one-slot entry. An existing full-length entry is reused and overwritten in
             ' place.
             If tmpStringArr Is Nothing OrElse tmpStringArr.Length = 1 Then
-                If mstrOrdSettingsMap.ContainsKey(pstrKey) Then
+                If mstrOrdSettingsMap.ContainsKey(pstrKey) AndAlso tmpStringArr IsNot Nothing AndAlso tmpStringArr.Length > 1 Then
                     tmpStringArr = mstrOrdSettingsMap.Item(pstrKey)
                     tmpStringArr(0) = Constants.General.YES_VALUE
                 Else
@@ -306,10 +306,12 @@ Partial Public Class frmUserSettings
                                                  Constants.General.NO_VALUE, Constants.General.NO_VALUE, Constants.General.NO_VALUE, _
                                                  Constants.General.NO_VALUE}
                     If Not mstrOrdSettingsMap.ContainsKey(pstrKey) Then
-                        ' The array is added before its slots are filled. Arrays are reference
+                        ' The array is stored before its slots are filled. Arrays are reference
                         ' types, so the writes below change the stored entry directly and no
                         ' second Add or assignment is needed.
                         mstrOrdSettingsMap.Add(pstrKey, tmpStringArr)
+                    Else
+                        mstrOrdSettingsMap.Item(pstrKey) = tmpStringArr
                     End If
                 End If
             End If
@@ -363,20 +365,6 @@ Partial Public Class frmUserSettings
             End If
 
             tmpStringArr(20) = CStr(txtDerivativeInitialMargin.Text.Trim)
-            ' Besides slot 20, the same text is pushed into the process-wide margins. CInt rounds
-            ' to even, so "12.5" becomes 12, and non-numeric text throws. The Catch then logs it,
-            ' slots 0 to 20 already hold the new values, and slots 21 to 30 of this record keep
-            ' their old ones.
-            If (tmpMarketType = Constants.General.MKT_CURRENCY_VALUE OrElse tmpMarketType = ALL_VALUE) AndAlso (tmpExchange <> Constants.General.EX_MCX_VALUE AndAlso tmpExchange <> Constants.General.EX_NCDEX_VALUE) Then
-                If Not String.IsNullOrEmpty(txtDerivativeInitialMargin.Text.Trim) Then
-                    Trading.GlobalCodes.CurrencyInitialMargin = CInt(txtDerivativeInitialMargin.Text.Trim)
-                End If
-            End If
-            If tmpMarketType = Constants.General.MKT_COMMODITIES_VALUE OrElse tmpMarketType = ALL_VALUE Then
-                If Not String.IsNullOrEmpty(txtDerivativeInitialMargin.Text.Trim) Then
-                    Trading.GlobalCodes.CommoditiesInitialMargin = CInt(txtDerivativeInitialMargin.Text.Trim)
-                End If
-            End If
             tmpStringArr(21) = CStr(txtMCXInitialMargin.Text.Trim)
 
             If rdbRetainValueSinceMonth.Checked Then
@@ -400,10 +388,24 @@ Partial Public Class frmUserSettings
             tmpStringArr(28) = (cmbHotValueVariable.Text.Trim)
             tmpStringArr(29) = (cmbOrderValidity.Text.Trim)
             tmpStringArr(30) = (cmbProductType.Text.Trim)
+            ' Besides slot 20, the same text is pushed into the process-wide margins. CInt rounds
+            ' to even, so "12.5" becomes 12, and non-numeric text throws. The Catch then logs it,
+            ' and all slots of this record already hold the new values.
+            If (tmpMarketType = Constants.General.MKT_CURRENCY_VALUE OrElse tmpMarketType = ALL_VALUE) AndAlso (tmpExchange <> Constants.General.EX_MCX_VALUE AndAlso tmpExchange <> Constants.General.EX_NCDEX_VALUE) Then
+                If Not String.IsNullOrEmpty(txtDerivativeInitialMargin.Text.Trim) Then
+                    Trading.GlobalCodes.CurrencyInitialMargin = CInt(txtDerivativeInitialMargin.Text.Trim)
+                End If
+            End If
+            If tmpMarketType = Constants.General.MKT_COMMODITIES_VALUE OrElse tmpMarketType = ALL_VALUE Then
+                If Not String.IsNullOrEmpty(txtDerivativeInitialMargin.Text.Trim) Then
+                    Trading.GlobalCodes.CommoditiesInitialMargin = CInt(txtDerivativeInitialMargin.Text.Trim)
+                End If
+            End If
         Catch ex As Exception
             ' Only the stack trace is logged, prefixed with the module name. The exception message
             ' is not part of the entry.
             Infrastructure.Logger.WriteLog(Constants.General.MODULE_ORDER_SETTINGS & ex.StackTrace)
+            Return False
         End Try
 
         Return True

@@ -40,11 +40,11 @@ Partial Public Class frmUserSettings
         End If
         Dim strResult As String
         Dim Id As String = fn.큓큸()
-        If IsNumeric(큲.Text) Then
+        If 큲.Text.Trim.Length > 0 Then
             If 큲.Text.Length > 0 Then
                 ' IsNumeric accepts decimals, and CLng rounds them. For example, 0.4 becomes 0 and
                 ' is rejected, while 0.6 becomes 1 and passes.
-                If CLng(큲.Text) <= 0 Then
+                If Not IsNumeric(큲.Text) OrElse CLng(큲.Text) <= 0 Then
                     퀭.큕(Me, fn.큳큒(), 퀭.gstrApplicationName, MessageBoxIcon.None)
                     큲.Focus()
                     큲.Text = fn.퀈()
@@ -144,7 +144,7 @@ Partial Public Class frmUserSettings
             End If
         End If
 
-        If IsNumeric(퀵.Text) AndAlso IsNumeric(퀫큃.Text) Then
+        If IsNumeric(큲.Text) AndAlso IsNumeric(퀫큃.Text) Then
             If CLng(큲.Text) < CLng(퀫큃.Text) Then
                 퀭.큕(Me, fn.큳큅(), 퀭.gstrApplicationName, Me.Text, MessageBoxIcon.Information)
                 퀵.Focus()
@@ -327,9 +327,9 @@ Partial Public Class frmUserSettings
         Dim strResult As String
         Dim Id As String = fn.큓큸()
 
-        ' Unlike 퀌, there is no zero or negative check here, so 0 goes straight to ValidateVolume.
-        ' Non-numeric text skips validation and is still stored.
-        If IsNumeric(퀫퀏.Text) AndAlso 퀫퀏.Text.Length > 0 Then
+        ' Unlike 퀌, there is no zero or negative check here, so 0 goes straight to ValidateVolume,
+        ' which also rejects non-numeric text.
+        If 퀫퀏.Text.Trim.Length > 0 Then
             strResult = Utilities.UtilityValidateChar.ValidateVolume(퀫퀏.Text, fn.큳퀇(), Id, 0, False)
             If strResult <> fn.큣큣() Then
                 퀭.큕(Me, strResult, 퀭.gstrApplicationName, MessageBoxIcon.None)
@@ -483,8 +483,8 @@ Partial Public Class frmUserSettings
 #Region " interactive dir event"
 
     Private Sub 큓(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
-        If e.KeyData <> Keys.D0 And e.KeyData <> Keys.D1 And e.KeyData <> Keys.D2 And e.KeyData <> Keys.D4 Then
-            e.Handled = False
+        If e.KeyData <> Keys.D0 And e.KeyData <> Keys.D1 And e.KeyData <> Keys.D2 And e.KeyData <> Keys.D3 And e.KeyData <> Keys.D4 And e.KeyData <> Keys.Back Then
+            e.SuppressKeyPress = True
         End If
     End Sub
     Private Sub 큪(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -499,8 +499,8 @@ Partial Public Class frmUserSettings
             If String.IsNullOrEmpty(퀫큷.Text.Trim) = False Then
 
 
-                ' CInt throws on non-numeric text, so only whole numbers reach these checks.
-                If CInt(퀫큷.Text.Trim) < 0 Then
+                ' Non-numeric text is rejected here, so only numbers reach the CInt checks.
+                If Not IsNumeric(퀫큷.Text.Trim) OrElse CInt(퀫큷.Text.Trim) < 0 Then
                     퀭.큕(Me, fn.큳퀺(), 퀭.gstrApplicationName, Me.Text, MessageBoxIcon.Warning)
                     퀫큷.Text = fn.퀈()
                     퀫큷.Focus()

@@ -78,7 +78,7 @@ Public Class frmWareHouseNCDEX
                     ctlInheritedList.Columns(5).Width = 0
 
                     If (ctlInheritedList.Items.Count > 0) Then
-                        Call EnableDisableButtons()
+                        btnClearAll.Enabled = True
                     End If
 
                     ' Data rows start at record 5. For 3 rows, iIndex runs 5, 6, 7.
@@ -93,7 +93,7 @@ Public Class frmWareHouseNCDEX
                         ' repeated key, which ends the loop and goes to the Catch.
                         strWareHouseLocationName = strWarehouseLocationName_V & Constants.Symbols.HYPHEN & strSeries_v
 
-                        Dim objWarehouseDetails As WarehouseDetails = New WarehouseDetails(strWarehouseID_V, strSeries_v, strWarehouseLocationName_V, strsymbol_V, strDeleteFlag_c)
+                        Dim objWarehouseDetails As WarehouseDetails = New WarehouseDetails(strWarehouseID_V, strWarehouseLocationName_V, strsymbol_V, strSeries_v, strDeleteFlag_c)
                         htbWarehouseDetails.Add(strWareHouseLocationName, objWarehouseDetails)
                     Next
                 Else
@@ -163,7 +163,7 @@ Public Class frmWareHouseNCDEX
     End Sub
 
     Private Sub frmWarehouseNCDEX_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' It starts disabled so that the first toggle after a successful search enables it.
+        ' It starts disabled until a successful search enables it.
         btnClearAll.Enabled = False
         ctlInheritedList.Columns.Add(Constants.WarehouseBean.LOCATION_NAME, CInt(ctlInheritedList.Width / 2) - 2, HorizontalAlignment.Left)
         ctlInheritedList.Columns.Add(Constants.WarehouseBean.SYMBOL, CInt(ctlInheritedList.Width / 2) - 2, HorizontalAlignment.Center)

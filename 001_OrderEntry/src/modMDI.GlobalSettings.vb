@@ -62,10 +62,10 @@ Partial Module modMDI
 
     ' If Remember session is checked, LastLoggedUser.txt holds the user login id and the 2FA file name
     Public Sub saveLastLoggedUser()
+        Dim lobjStreamWriter As StreamWriter = Nothing
         Try
-            ' Exits only when login details exist and the login id is empty.
-            If Not gobjUtilityLoginDetails Is Nothing AndAlso String.IsNullOrEmpty(gobjUtilityLoginDetails.UserLoginId) Then Exit Sub
-            Dim lobjStreamWriter As StreamWriter
+            ' Exits when login details exist and the login id is empty, or when login details are missing while retention is on.
+            If (gobjUtilityLoginDetails Is Nothing AndAlso gblnRetainLastLoginInfo) OrElse (Not gobjUtilityLoginDetails Is Nothing AndAlso String.IsNullOrEmpty(gobjUtilityLoginDetails.UserLoginId)) Then Exit Sub
             lobjStreamWriter = New StreamWriter(LAST_LOGGED_USER_FILE)
 
             If gblnRetainLastLoginInfo Then
@@ -81,6 +81,8 @@ Partial Module modMDI
             lobjStreamWriter.Close()
 
         Catch ex As Exception
+        Finally
+            If Not lobjStreamWriter Is Nothing Then lobjStreamWriter.Close()
         End Try
     End Sub
 
@@ -116,12 +118,12 @@ Partial Module modMDI
     Public Sub setCurrSettingsFile()
         Dim lobjStreamWriter As StreamWriter
         Try
-            lobjStreamWriter = New StreamWriter(CURRENT_SETTINGS_FILE)
             If File.Exists(Application.StartupPath + "\" + CURRENT_SETTINGS_FILE) Then
                 ' Resets attributes such as ReadOnly on the copy under the startup folder to
                 ' Normal.
                 File.SetAttributes(Application.StartupPath + "\" + CURRENT_SETTINGS_FILE, FileAttributes.Normal)
             End If
+            lobjStreamWriter = New StreamWriter(CURRENT_SETTINGS_FILE)
             lobjStreamWriter.WriteLine(gstrCurrSettingsFile)
             lobjStreamWriter.Flush()
             lobjStreamWriter.Close()

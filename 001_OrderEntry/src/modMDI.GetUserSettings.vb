@@ -27,6 +27,11 @@ Imports Infrastructure
 Partial Module modMDI
 
     ''' <summary>
+    ''' User whose window layouts are currently held in FormDetails.WindowsLocationAndSize.
+    ''' </summary>
+    Private mstrWindowSettingsUserId As String = Nothing
+
+    ''' <summary>
     ''' Reloads every per-user setting into shared globals and static members on login or user
     ''' switch. Everything sits in one Try, so a failure on any read skips all reads after it, and
     ''' those settings keep whatever values they held before, possibly the previous user's.
@@ -330,13 +335,15 @@ Partial Module modMDI
             ' are loaded.
             GUI.FormDetails.SaveWindowsLocationAndSize = gblnSaveWindowLocationAndState
             ' Window layouts are read only when saving is enabled, and only when nothing is loaded
-            ' yet. A non-empty dictionary already in memory is not reloaded on a user switch.
+            ' yet or the layouts in memory belong to a different user.
             If gblnSaveWindowLocationAndState Then
                 UserWindowSettings.OpenTable(gobjSQLLiteUserScreenFieldsCon, gobjUtilityLoginDetails.UserId)
 
                 If (GUI.FormDetails.WindowsLocationAndSize Is Nothing OrElse _
-                    GUI.FormDetails.WindowsLocationAndSize.Count = 0) Then
+                    GUI.FormDetails.WindowsLocationAndSize.Count = 0 OrElse _
+                    Not String.Equals(mstrWindowSettingsUserId, CStr(gobjUtilityLoginDetails.UserId))) Then
                     GUI.FormDetails.WindowsLocationAndSize = UserWindowSettings.GetWindowsLocationAndSize(gobjSQLLiteUserScreenFieldsCon, gobjUtilityLoginDetails.UserId)
+                    mstrWindowSettingsUserId = CStr(gobjUtilityLoginDetails.UserId)
                 End If
             Else
                 ' Cleared when disabled, so a later enable finds it empty and reloads from the

@@ -228,9 +228,12 @@ Partial Module modMDI
             If gblnSaveWindowLocationAndState Then
                 ' The window table is opened for this user before the layout is read from it.
                 UserWindowSettingsSQL.OpenTable(gobjUserScreenFieldsConn, gobjUtilityLoginDetails.UserId)
-                ' A layout that is already loaded and non-empty is kept. The stored layout is read
-                ' only when none is held yet.
-                If FormDetails.WindowsLocationAndSize Is Nothing OrElse FormDetails.WindowsLocationAndSize.Count = 0 Then FormDetails.WindowsLocationAndSize = UserWindowSettingsSQL.GetWindowsLocationAndSize(gobjUserScreenFieldsConn, gobjUtilityLoginDetails.UserId)
+                ' A layout that is already loaded and non-empty is kept for the same user. The stored
+                ' layout is read when none is held yet or the one held is another user's.
+                If FormDetails.WindowsLocationAndSize Is Nothing OrElse FormDetails.WindowsLocationAndSize.Count = 0 OrElse Not String.Equals(mstrWindowSettingsUserId, CStr(gobjUtilityLoginDetails.UserId)) Then
+                    FormDetails.WindowsLocationAndSize = UserWindowSettingsSQL.GetWindowsLocationAndSize(gobjUserScreenFieldsConn, gobjUtilityLoginDetails.UserId)
+                    mstrWindowSettingsUserId = CStr(gobjUtilityLoginDetails.UserId)
+                End If
             Else
                 ' With saving off, any held layout is dropped so that no saved positions are
                 ' applied.

@@ -178,9 +178,9 @@ Partial Module modMDI
                     gfrmScripAdd.ctlScriptAdd.Size = New Drawing.Size(1600, (23 * pintNoOfLegs))
                 Else
 
-                    ' The height is only set when not already extended. After an earlier 3-leg
-                    ' call left the host at 149, a single-leg bar keeps 149 and sits at Top 126.
-                    If gblnIsMenuHeightExtended = False Then
+                    ' The height is set when not already extended, or when the last bar shown had
+                    ' more than one leg, so a single-leg bar does not keep the taller host height.
+                    If gblnIsMenuHeightExtended = False OrElse intNoOfLegs > 1 Then
                         If frmMDI.Width >= 1600 Then
                             frmMDI.ElementHost1.Height = 103
                         Else
@@ -208,13 +208,13 @@ Partial Module modMDI
                     gblnIsMenuHeightExtended = True
                 End If
             Catch ex As Exception
-
+                logger.WriteLog("Error in ShowScripAddControl:" & ex.StackTrace & ex.Message)
             End Try
             ' This sits outside the inner Try so layout resumes even when a step above throws.
-            ' Inner exceptions are dropped without logging.
+            ' Inner exceptions are logged.
             gfrmScripAdd.ResumeLayout()
         Catch ex As Exception
-
+            logger.WriteLog("Error in ShowScripAddControl:" & ex.StackTrace & ex.Message)
         End Try
 
     End Sub
@@ -295,7 +295,7 @@ Partial Module modMDI
                         gblnIsMenuHeightExtended = True
                     End If
                 Catch ex As Exception
-
+                    logger.WriteLog("Error in ShowScripAddControl:" & ex.StackTrace & ex.Message)
                 End Try
                 gfrmScripAddNew.ResumeLayout()
             End If
@@ -324,7 +324,8 @@ Partial Module modMDI
         If ((modifiers And System.Windows.Input.ModifierKeys.Alt) = System.Windows.Input.ModifierKeys.Alt) Then forms = forms Or System.Windows.Forms.Keys.Alt
         If ((modifiers And System.Windows.Input.ModifierKeys.Control) = System.Windows.Input.ModifierKeys.Control) Then forms = forms Or System.Windows.Forms.Keys.Control
         If ((modifiers And System.Windows.Input.ModifierKeys.Shift) = System.Windows.Input.ModifierKeys.Shift) Then forms = forms Or System.Windows.Forms.Keys.Shift
-        If ((modifiers And System.Windows.Input.ModifierKeys.Windows) = System.Windows.Input.ModifierKeys.Windows) Then forms = forms Or System.Windows.Forms.Keys.LWin
+        ' Forms.Keys has no modifier flag for the Windows key, so it adds no bits here.
+        If ((modifiers And System.Windows.Input.ModifierKeys.Windows) = System.Windows.Input.ModifierKeys.Windows) Then forms = forms Or System.Windows.Forms.Keys.None
 
         Return forms
     End Function
@@ -360,11 +361,11 @@ Partial Module modMDI
                 gfrmScripAdd.AddScript(pstrMkt)
                 gfrmScripAdd.Activate()
             Catch ex As Exception
-
+                logger.WriteLog("Error in ShowScripAddControl_SLB:" & ex.StackTrace & ex.Message)
             End Try
             gfrmScripAdd.ResumeLayout()
         Catch ex As Exception
-
+            logger.WriteLog("Error in ShowScripAddControl_SLB:" & ex.StackTrace & ex.Message)
         End Try
 
     End Sub

@@ -227,10 +227,9 @@ namespace CommonFrontEnd.Common
                 result |= System.Windows.Forms.Keys.Control;
             if ((modifiers & ModifierKeys.Shift) == ModifierKeys.Shift)
                 result |= System.Windows.Forms.Keys.Shift;
-            // Either Windows key is reported as LWin, because WPF does not distinguish left from
-            // right here.
+            // Forms.Keys has no modifier flag for the Windows key, so it adds no bits here.
             if ((modifiers & ModifierKeys.Windows) == ModifierKeys.Windows)
-                result |= System.Windows.Forms.Keys.LWin;
+                result |= System.Windows.Forms.Keys.None;
 
             return result;
         }

@@ -391,9 +391,9 @@ Friend Module modMDI
     Public Sub ShowMarketStatistics(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByRef pobjMarketStatisticsFormObject As Object, ByVal pobjCallerForm As Object, ByVal pobjMdiParent As Form, ByVal pstrReceiveScripsFucnName As String, Optional ByVal pstrSymbol As String = "", Optional ByVal pstrInstrumentName As String = "", Optional ByVal pstrOptionType As String = "", Optional ByVal pstrExpiryDate As String = "", Optional ByVal pblnAutoRefresh As Boolean = True, Optional ByVal pblnMultiSelect As Boolean = True)
 
         Try
-            ' The form is held only in the global. The ByRef argument is read solely to decide
-            ' whether to close the previous form and is never assigned.
-            If gfrmMarketStatistics IsNot Nothing AndAlso _
+            ' The form is held only in the global. The ByRef argument is neither read nor
+            ' assigned.
+            If gfrmMarketStatistics IsNot Nothing AndAlso Not gfrmMarketStatistics.IsDisposed AndAlso _
                gfrmMarketStatistics.ExchangeId = pintExchangeId AndAlso _
                gfrmMarketStatistics.MarketId = pintMarketId AndAlso _
                gfrmMarketStatistics.Caller Is pobjCallerForm Then
@@ -420,7 +420,7 @@ Friend Module modMDI
                 End If
             Else
                 ' form is not present, create it
-                If pobjMarketStatisticsFormObject IsNot Nothing Then
+                If gfrmMarketStatistics IsNot Nothing Then
                     RemoveHandler gfrmMarketStatistics.SelectionFinished, AddressOf ReceiveSelectedScript
                     gfrmMarketStatistics.Close()
                     gfrmMarketStatistics = Nothing

@@ -65,10 +65,11 @@ Public Class frmMulticastSettings
             configXMLDoc.Load(String.Concat(Application.StartupPath, ConfigFile.ModuleMulticastSettingFileName))
 
             Dim nodeList As XmlNodeList = configXMLDoc.SelectSingleNode(ConfigFile.Configurations).ChildNodes
-            ' Every child of the configurations node must carry the key and value attributes. A
+            ' Every element under the configurations node must carry the key and value attributes. A
             ' node without them throws, and the catch then leaves the rest of the form unfilled.
             ' Keys match after trimming and ignoring case.
             For Each node As XmlNode In nodeList
+                If node.NodeType <> XmlNodeType.Element Then Continue For
                 If node.Attributes(ConfigFile.Key).Value.Trim.ToUpper = ConfigFile.tick_multicast_groupip_comibined.ToUpper Then
                     strEQMulticastIP = node.Attributes(ConfigFile.Value).Value
                 ElseIf node.Attributes(ConfigFile.Key).Value.Trim.ToUpper = ConfigFile.tick_multicast_groupip_der.ToUpper Then
@@ -364,6 +365,7 @@ Public Class frmMulticastSettings
                 ' Only nodes already in the file are updated. A key absent from the file is not
                 ' added.
                 For Each node As XmlNode In nodeList
+                    If node.NodeType <> XmlNodeType.Element Then Continue For
                     If node.Attributes(ConfigFile.Key).Value.Trim.ToUpper = ConfigFile.tick_multicast_groupip_comibined.ToUpper Then
                         node.Attributes(ConfigFile.Value).Value = strEQMulticastIP
                     ElseIf node.Attributes(ConfigFile.Key).Value.Trim.ToUpper = ConfigFile.tick_multicast_groupip_der.ToUpper Then

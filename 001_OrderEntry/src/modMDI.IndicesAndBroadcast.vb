@@ -209,9 +209,9 @@ Partial Module modMDI
     End Function
 
     ''' <summary>
-    ''' All four ZALVITRO multicast interface entries get the same address, the first one the host's DNS
-    ''' entry lists. That address may be IPv6. Any error leaves the file unsaved and is swallowed
-    ''' without logging.
+    ''' All four ZALVITRO multicast interface entries get the same address, the first IPv4 one the host's DNS
+    ''' entry lists, or the first entry when none is IPv4. Any error leaves the file unsaved and is
+    ''' logged.
     ''' </summary>
     Public Sub SaveMulticastSettings()
         Try
@@ -224,15 +224,23 @@ Partial Module modMDI
             strZALVITROCurIpAddress = ""
             strZALVITROCommIpAddress = ""
             Dim localhostInfo As IPHostEntry = Dns.GetHostEntry(Dns.GetHostName)
-            strBSEEQIpAddress = localhostInfo.AddressList(0).ToString
-            strZALVITRODerIpAddress = localhostInfo.AddressList(0).ToString
-            strZALVITROCurIpAddress = localhostInfo.AddressList(0).ToString
-            strZALVITROCommIpAddress = localhostInfo.AddressList(0).ToString
+            Dim objLocalAddress As IPAddress = localhostInfo.AddressList(0)
+            For Each objAddr As IPAddress In localhostInfo.AddressList
+                If objAddr.AddressFamily = AddressFamily.InterNetwork Then
+                    objLocalAddress = objAddr
+                    Exit For
+                End If
+            Next
+            strBSEEQIpAddress = objLocalAddress.ToString
+            strZALVITRODerIpAddress = objLocalAddress.ToString
+            strZALVITROCurIpAddress = objLocalAddress.ToString
+            strZALVITROCommIpAddress = objLocalAddress.ToString
             Dim strDestPath As String = Application.StartupPath & "/DirectController.exe.config"
             Dim configXmlDoc As New ConfigXmlDocument()
             configXmlDoc.Load(Application.StartupPath & "\DirectController.exe.config")
             Dim Children As XmlNodeList = configXmlDoc.SelectSingleNode("configuration/appSettings").ChildNodes
             For Each Child As XmlNode In Children
+                If Child.NodeType <> XmlNodeType.Element Then Continue For
                 ' Keys are compared trimmed and case-insensitively. A child node without a "key"
                 ' attribute throws, which abandons the save.
                 If (Child.Attributes("key").Value.Trim.ToUpper = "BSEEQMultiCastInterfaceIP".ToUpper) Then
@@ -248,6 +256,7 @@ Partial Module modMDI
             ' Save runs only after every child node has been processed.
             configXmlDoc.Save(Application.StartupPath & "\DirectController.exe.config")
         Catch ex As Exception
+            Logger.WriteLog("Error in SaveMulticastSettings : " & ex.Message)
         End Try
     End Sub
     Public Sub CheckAndStartDirectBcastProcess()

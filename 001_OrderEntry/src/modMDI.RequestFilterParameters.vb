@@ -16,7 +16,7 @@ Partial Module modMDI
             If TypeOf ctrl Is TableLayoutPanel Or TypeOf ctrl Is cmpPanel Or TypeOf ctrl Is TabControl Or TypeOf ctrl Is cmpTabPage Then
                 For i As Integer = 0 To ctrl.Controls.Count - 1
                     If TypeOf ctrl.Controls(i) Is Label Or TypeOf ctrl.Controls(i) Is Button Or TypeOf ctrl.Controls(i) Is cmpButton Then
-                        If Not ctrl.Text.Contains("User Info") Or Not ctrl.Text.Contains("Off Address") Or Not ctrl.Text.Contains("Res Address") Or Not ctrl.Text.Contains("User Profiles") Then
+                        If Not ctrl.Text.Contains("User Info") AndAlso Not ctrl.Text.Contains("Off Address") AndAlso Not ctrl.Text.Contains("Res Address") AndAlso Not ctrl.Text.Contains("User Profiles") Then
                             ctrl.Controls.Item(i).Font = New Font("Verdana", Convert.ToSingle(size), FontStyle.Regular)
                         End If
                     ElseIf ctrl.Controls.Item(i).Name.Contains("pnlSymbolSeries") Then

@@ -760,9 +760,9 @@ Partial Module modMDI
 
 
         Catch Exc As Exception
-            ' Failures are written only to the console. Callers see no exception and get empty IP
+            ' Failures are written to the log. Callers see no exception and get empty IP
             ' and mode values.
-            Console.WriteLine(Exc.Message)
+            Logger.WriteLog("Error in ReadPortsInGlobalVar : " & Exc.Message)
         Finally
             ' This clears only the local reference.
             objConnPorts = Nothing

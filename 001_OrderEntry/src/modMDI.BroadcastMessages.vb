@@ -444,9 +444,11 @@ Module modMDI
                     End If
                 End If
 
+                strToken = strToken1 & "~" & strToken2
+
             End If
 
-            If Not String.IsNullOrWhiteSpace(strToken) Then
+            If Not String.IsNullOrWhiteSpace(strToken.Trim("~"c)) Then
 
 
                 If pblnOpen = True Then
@@ -635,7 +637,7 @@ Module modMDI
                 'Adding all the security ID's
                 For i As Integer = 0 To gobjUserAlertController.TokenColl().Count - 1
 
-                    If Not objTokenList.Contains(CType(gobjUserAlertController.TokenColl()(i), String)) Then
+                    If Not objTokenList.Contains(CType(gobjUserAlertController.TokenColl()(i), String).Trim().ToUpper()) Then
                         objTokenList.Add(CType(gobjUserAlertController.TokenColl()(i), String).Trim().ToUpper())
                         objTokenList.Add("~")
                     End If
@@ -814,7 +816,7 @@ Module modMDI
         For Each cmpForm In gfrmMDIMain.MdiChildren()
             If cmpForm.GetType Is GetType(frmNSEAuctionMarketWatch) AndAlso cmpForm.Visible = True Then
                 Dim objSecurityAutoCollapse As frmNSEAuctionMarketWatch = DirectCast(cmpForm, frmNSEAuctionMarketWatch)
-                objList.Add(frmNSEAuctionMarketWatch.GetMessageString(True))
+                objList.Add(objSecurityAutoCollapse.GetMessageString(True))
             End If
         Next
 
@@ -898,7 +900,7 @@ Module modMDI
     ''' -------------------------------------------------------------------------
     Public Function getformattedDate() As String
         Dim strReturnValue As String = ""
-        Dim objCommand As SqlCommand
+        Dim objCommand As SqlCommand = Nothing
         ' The single shared connection is locked so that commands from other threads do not
         ' overlap on it. SyncLock throws if gobjTransactionConn is Nothing, and that happens
         ' outside the Try.
@@ -908,9 +910,12 @@ Module modMDI
                 ' Style 109 output cut to 11 characters keeps only the month, day and year part.
                 objCommand.CommandText = "select convert(varchar(11),getdate(),109)"
                 strReturnValue = CStr(objCommand.ExecuteScalar())
-                objCommand.Dispose()
 
             Catch ex As Exception
+            Finally
+                If Not objCommand Is Nothing Then
+                    objCommand.Dispose()
+                End If
             End Try
         End SyncLock
         ' Returns "" if the query fails.

@@ -140,8 +140,11 @@ Partial Module modMDI
                         pstrMessage &= vbCrLf & " Table Not Found : " & Constants.General.TABLE_SCREEN_FIELDS
                     End If
                 End If
+            Else
+                pstrMessage &= " Unable To Connect : " & Constants.General.DATABASE_SCREENS
             End If
         Catch ex As Exception
+            pstrMessage &= vbCrLf & " Error : " & ex.Message
             WriteLog("Error in ISSQLiteWorking. " & ex.Message.ToString)
             WriteLog("Error in ISSQLiteWorking. " & ex.StackTrace.ToString())
         End Try
@@ -409,10 +412,10 @@ Partial Module modMDI
                 Finally
                     If drClientVersion IsNot Nothing Then
                         drClientVersion.Close()
-                        If cmdGetClientVersion IsNot Nothing Then
-                            cmdGetClientVersion.Dispose()
-                        End If
                         drClientVersion = Nothing
+                    End If
+                    If cmdGetClientVersion IsNot Nothing Then
+                        cmdGetClientVersion.Dispose()
                     End If
                     cmdGetClientVersion = Nothing
                 End Try

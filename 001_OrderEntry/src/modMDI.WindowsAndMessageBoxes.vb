@@ -28,10 +28,10 @@ Partial Module modMDI
             If pblnCalledFrmPOPUP = True Then
                 If gstrActivePopupWin <> "" Then
                     ' The next pop-up in the cycle is the one whose Tag is one past the current
-                    ' pop-up's Tag. With no current pop-up, the start is the highest Tag, so the
-                    ' step below wraps to the first pop-up.
+                    ' pop-up's Tag. With no current pop-up, the start is one past the highest Tag, so
+                    ' the step below wraps to the first pop-up.
                     lintTagIndexToBeSelected = DirectCast(gfrmPopupWinColl.Item(gstrActivePopupWin), cmpForm).Tag + 1
-                Else : lintTagIndexToBeSelected = gstrActivePopUpTabIndex
+                Else : lintTagIndexToBeSelected = gstrActivePopUpTabIndex + 1
                 End If
 
                 '================================
@@ -368,7 +368,13 @@ lblnLoop:
             lfrmMarketWatch.Text = lstrName
             lfrmMarketWatch.Show()
 
-            lfrmMarketWatch.LoadMultiLegMW(pintMarketWatchID)
+            Try
+                lfrmMarketWatch.LoadMultiLegMW(pintMarketWatchID)
+            Catch
+                lfrmMarketWatch.Close()
+                lfrmMarketWatch.Dispose()
+                Throw
+            End Try
 
             gfrmMarketWatch.Add(lfrmMarketWatch)
             lfrmMarketWatch.ShowAddScrip(Not gblnIsFIXAddScrip, False)

@@ -58,8 +58,8 @@ Partial Module modMDI
                         ' Both outputs start with the same header, and each key is then written to
                         ' exactly one of them.
                         lobjDirectbroacastMessage.Insert(0, lobjBoltPlusMessage.ToString)
-                        ' Header length, used after the loop to tell whether any key reached the
-                        ' main-feed message.
+                        ' Header length, used after the loop to tell whether any key reached
+                        ' either message.
                         Dim lintLengthOfHeaderPlusInstanceId As Short = lobjBoltPlusMessage.Length
                         For lintCount As Integer = 0 To lstrFasTradeMessages.Length - 1
                             If String.IsNullOrWhiteSpace(lstrFasTradeMessages(lintCount)) = False Then
@@ -67,10 +67,11 @@ Partial Module modMDI
                             End If
 
                         Next
-                        If lobjDirectbroacastMessage.Length > 0 Then
-                            ' When no key went to direct broadcast, this removes the header's
-                            ' closing pipe instead of a tilde.
+                        ' When no key went to direct broadcast, the bare header is cleared.
+                        If lobjDirectbroacastMessage.Length > lintLengthOfHeaderPlusInstanceId Then
                             lobjDirectbroacastMessage.Remove(lobjDirectbroacastMessage.Length - 1, 1)  'Removing the last tilde
+                        Else
+                            lobjDirectbroacastMessage.Clear()
                         End If
                         ' If no key was added, the bare header is cleared so no empty request is
                         ' produced.
@@ -159,7 +160,9 @@ Partial Module modMDI
 
                 Else
 
-                    ' When the script is not found, only 0 is written, without the key.
+                    ' When the script is not found, the key is written with 0 as its token.
+                    pobjDirectBroadcastMessage.Append(pstrKey)
+                    pobjDirectBroadcastMessage.Append("^")
                     pobjDirectBroadcastMessage.Append(0) 'Sending 0 as token in open message
                 End If
                 pobjDirectBroadcastMessage.Append("~")
@@ -306,9 +309,9 @@ Partial Module modMDI
                 gobjServerSocket.Listen(gstrServerSocketIP, gstrServerSocketPort)
                 ' The queue is created before Start because the pump thread consumes it. The
                 ' synchronized wrapper lets the socket handlers and the pump thread share it. A
-                ' Thread object can be started only once, so a second pass here throws and is
-                ' logged below.
-                If gobjExcelAndChartMsgMessagePumpThread.ThreadState <> ThreadState.SuspendRequested Then
+                ' Thread object can be started only once, so a later pass keeps the running
+                ' thread and its queue.
+                If (gobjExcelAndChartMsgMessagePumpThread.ThreadState And ThreadState.Unstarted) = ThreadState.Unstarted Then
                     mobjSocketExcelAndChartMsgQueue = New Collections.Queue
                     gobjSync_ExcelAndChartMsgQueue = Queue.Synchronized(mobjSocketExcelAndChartMsgQueue) 'Create the Synchronized Queue
                     gobjExcelAndChartMsgMessagePumpThread.Start() 'Start the Thread

@@ -201,16 +201,15 @@ Module modMDI
                                                          End If
 
                                                          Return True
-                                                     Catch
+                                                     Catch ex As Exception
 
                                                          ' This StackTrace is built here, so it records the
-                                                         ' stack of the Catch block. The caught exception is
-                                                         ' not bound to a variable, and its message and its
-                                                         ' own stack are not part of the log or the message
-                                                         ' box.
+                                                         ' stack of the Catch block. The caught exception,
+                                                         ' with its message and its own stack, is written to
+                                                         ' the log but is not part of the message box.
                                                          Dim objTrace As New StackTrace
-                                                         Call Infrastructure.Logger.WriteLog("Error in SaveUserSettings " & objTrace.ToString)
-                                                         ' The same trace shown in the log is shown to the
+                                                         Call Infrastructure.Logger.WriteLog("Error in SaveUserSettings " & ex.ToString() & vbCrLf & objTrace.ToString)
+                                                         ' The trace of the Catch block is shown to the
                                                          ' user. The method still returns False afterwards.
                                                          MessageBox.Show("Some Thing Nasty Happened " & vbCrLf & " Stack Trace : - " & objTrace.ToString)
                                                      End Try

@@ -181,10 +181,10 @@ Partial Module modMDI
 
                 End If
             Catch ex As Exception
-                ' The trace is captured at this catch point, and the exception's own message is
-                ' not logged.
+                ' The trace is captured at this catch point; the exception, with its message and
+                ' its own stack, is logged before it.
                 Dim strStack As New System.Diagnostics.StackTrace
-                Logger.WriteLog("Error in SaveUserSettings " & strStack.ToString())
+                Logger.WriteLog("Error in SaveUserSettings " & ex.ToString() & vbNewLine & strStack.ToString())
                 MessageBox.Show("Some Thing Nasty Happened " & vbNewLine & " Stack Trace : - " & strStack.ToString())
             End Try
         Catch ex As Exception

@@ -431,9 +431,9 @@ Partial Module 퀭
             Catch ex As System.Exception
                 Dim trace As StackTrace
                 trace = New StackTrace()
-                ' The trace is built here with New StackTrace, so it shows where this handler runs
-                ' and not where ex was thrown.
-                Logger.WriteLog(a.fn.퀽큒() & trace.ToString)
+                ' The trace is built here with New StackTrace, so it shows where this handler runs;
+                ' ex, with its message and the stack where it was thrown, is logged before it.
+                Logger.WriteLog(a.fn.퀽큒() & ex.ToString() & vbCrLf & trace.ToString)
                 MessageBox.Show(a.fn.퀽퀇() & trace.ToString)
             End Try
         Catch ex As System.Exception

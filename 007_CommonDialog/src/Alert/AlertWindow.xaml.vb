@@ -242,6 +242,7 @@ Namespace Alert
         Private Sub ONCloseWindow(sender As Object, e As EventArgs)
             ' The remaining windows keep their positions. Nothing restacks them.
             AlertForms.Remove(Me)
+            RemoveHandler AlertWindow.AllFormClose, New AllFormCoseHandler(AddressOf OnAllFormClose)
             Me.Close()
         End Sub
 

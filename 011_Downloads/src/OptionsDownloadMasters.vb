@@ -144,12 +144,14 @@ Friend Class OptionsDownloadMasters
                 mSqlCommand = ioDbConnection.CreateCommand
                 mSqlCommand.CommandText = StringTable.쀹()
                 mSqlCommand.ExecuteNonQuery()
+                mSqlCommand.Dispose()
                 mSqlCommand = Nothing
 
             End If
             Return True
 
         Catch exc As Exception
+            If Not mSqlCommand Is Nothing Then mSqlCommand.Dispose()
             mSqlCommand = Nothing
             Return False
         End Try
@@ -241,6 +243,7 @@ Friend Class OptionsDownloadMasters
         Catch exc As Exception
             Logger.WriteLog(StringTable.쀡() & exc.Message)
         Finally
+            If Not lCmd Is Nothing Then lCmd.Dispose()
             lCmd = Nothing
         End Try
         Return lCount
@@ -275,6 +278,7 @@ Friend Class OptionsDownloadMasters
             Return lSb.ToString
 
         Catch exc As Exception
+            Logger.WriteLog(exc.Message)
         End Try
         Return StringTable.쀓()
     End Function
@@ -312,6 +316,7 @@ Friend Class OptionsDownloadMasters
         Catch exc As Exception
             Logger.WriteLog(StringTable.뿘() & exc.Message)
         Finally
+            If Not lCmd Is Nothing Then lCmd.Dispose()
             lCmd = Nothing
         End Try
         Return lCount
@@ -329,6 +334,7 @@ Friend Class OptionsDownloadMasters
         Catch exc As Exception
             Logger.WriteLog(StringTable.쁎() & exc.Message)
         Finally
+            If Not lCmd Is Nothing Then lCmd.Dispose()
             lCmd = Nothing
         End Try
         Return lCount
@@ -400,6 +406,7 @@ Friend Class OptionsDownloadMasters
         Catch exc As Exception
             Logger.WriteLog(StringTable.쁋() & exc.Message)
         Finally
+            If Not lCmd Is Nothing Then lCmd.Dispose()
             lCmd = Nothing
         End Try
         Return lCount
@@ -471,6 +478,7 @@ Friend Class OptionsDownloadMasters
         Catch exc As Exception
             Logger.WriteLog(StringTable.뿜쀟() & exc.Message)
         Finally
+            If Not lCmd Is Nothing Then lCmd.Dispose()
             lCmd = Nothing
         End Try
         Return lCount
@@ -533,6 +541,7 @@ Friend Class OptionsDownloadMasters
         Catch exc As Exception
             Logger.WriteLog(StringTable.뿜쀹() & exc.Message)
         Finally
+            If Not lCmd Is Nothing Then lCmd.Dispose()
             lCmd = Nothing
         End Try
         Return lCount
@@ -609,6 +618,7 @@ Friend Class OptionsDownloadMasters
         Catch exc As Exception
             Logger.WriteLog(StringTable.뿜쀼() & exc.Message)
         Finally
+            If Not lCmd Is Nothing Then lCmd.Dispose()
             lCmd = Nothing
         End Try
         Return lCount
@@ -685,6 +695,7 @@ Friend Class OptionsDownloadMasters
         Catch exc As Exception
             Logger.WriteLog(StringTable.뿜뿧() & exc.Message)
         Finally
+            If Not lCmd Is Nothing Then lCmd.Dispose()
             lCmd = Nothing
         End Try
         Return lCount
@@ -761,6 +772,7 @@ Friend Class OptionsDownloadMasters
         Catch exc As Exception
             Logger.WriteLog(StringTable.뿜쀏() & exc.Message)
         Finally
+            If Not lCmd Is Nothing Then lCmd.Dispose()
             lCmd = Nothing
         End Try
         Return lCount
@@ -823,6 +835,7 @@ Friend Class OptionsDownloadMasters
         Catch exc As Exception
             Logger.WriteLog(StringTable.쀉뿪() & exc.Message)
         Finally
+            If Not lCmd Is Nothing Then lCmd.Dispose()
             lCmd = Nothing
         End Try
         Return lCount
@@ -884,6 +897,7 @@ Friend Class OptionsDownloadMasters
         Catch exc As Exception
             Logger.WriteLog(StringTable.쀉쀬() & exc.Message)
         Finally
+            If Not lCmd Is Nothing Then lCmd.Dispose()
             lCmd = Nothing
         End Try
         Return lCount
@@ -994,6 +1008,7 @@ Friend Class OptionsDownloadMasters
                             End If
                             lInserted += lSqliteCommand.ExecuteNonQuery()
                         Catch exc As Exception
+                            Logger.WriteLog(exc.Message)
                         End Try
                         If (lInserted Mod 100) = 0 Then
                             lSqliteCommand.Transaction.Commit()
@@ -1029,8 +1044,8 @@ Friend Class OptionsDownloadMasters
                             End If
                             lInserted += lSqliteCommand.ExecuteNonQuery()
                         Catch exc As Exception
+                            Logger.WriteLog(exc.Message)
                         End Try
-                        lSqliteCommand.ExecuteNonQuery()
 
                         If (lInserted Mod 10000) = 0 Then
                             lSqliteCommand.Transaction.Commit()
@@ -1066,8 +1081,8 @@ Friend Class OptionsDownloadMasters
                             End If
                             lInserted += lSqliteCommand.ExecuteNonQuery()
                         Catch exc As Exception
+                            Logger.WriteLog(exc.Message)
                         End Try
-                        lSqliteCommand.ExecuteNonQuery()
 
                         If (lInserted Mod 100) = 0 Then
                             lSqliteCommand.Transaction.Commit()
@@ -1103,8 +1118,8 @@ Friend Class OptionsDownloadMasters
                             End If
                             lInserted += lSqliteCommand.ExecuteNonQuery()
                         Catch exc As Exception
+                            Logger.WriteLog(exc.Message)
                         End Try
-                        lSqliteCommand.ExecuteNonQuery()
 
                         If (lInserted Mod 100) = 0 Then
                             lSqliteCommand.Transaction.Commit()
@@ -1140,8 +1155,8 @@ Friend Class OptionsDownloadMasters
                             End If
                             lInserted += lSqliteCommand.ExecuteNonQuery()
                         Catch exc As Exception
+                            Logger.WriteLog(exc.Message)
                         End Try
-                        lSqliteCommand.ExecuteNonQuery()
 
                         If (lInserted Mod 100) = 0 Then
                             lSqliteCommand.Transaction.Commit()
@@ -1166,8 +1181,13 @@ Friend Class OptionsDownloadMasters
                     lFields = lRows(j).Split(","c)
                     lExistsSql = If(StringTable.쀉뿝() & lFields(0), StringTable.쀓())
 
-                    lSqliteCommand.CommandText = lExistsSql.ToString
-                    lCountOfTotalRows = CInt(lSqliteCommand.ExecuteScalar)
+                    Try
+                        lSqliteCommand.CommandText = lExistsSql.ToString
+                        lCountOfTotalRows = CInt(lSqliteCommand.ExecuteScalar)
+                    Catch exc As Exception
+                        Logger.WriteLog(StringTable.쀉뿦())
+                        Continue For
+                    End Try
                     Try
                         If lCountOfTotalRows > 0 Then
                             lSqliteCommand.CommandText = GetEntryAsString_Update_FinancialTotalsHistory(lFields)
@@ -1176,6 +1196,7 @@ Friend Class OptionsDownloadMasters
                         End If
                         lInserted += lSqliteCommand.ExecuteNonQuery()
                     Catch exc As Exception
+                        Logger.WriteLog(exc.Message)
                     End Try
 
                     If (lInserted Mod 100) = 0 Then
@@ -1215,8 +1236,8 @@ Friend Class OptionsDownloadMasters
                             lCommitTransaction = True
                             lInserted += lSqliteCommand.ExecuteNonQuery()
                         Catch exc As Exception
+                            Logger.WriteLog(exc.Message)
                         End Try
-                        lSqliteCommand.ExecuteNonQuery()
 
                         If (lInserted Mod 100) = 0 Then
                             lSqliteCommand.Transaction.Commit()
@@ -1257,8 +1278,8 @@ Friend Class OptionsDownloadMasters
                             lCommitTransaction = True
                             lInserted += lSqliteCommand.ExecuteNonQuery()
                         Catch exc As Exception
+                            Logger.WriteLog(exc.Message)
                         End Try
-                        lSqliteCommand.ExecuteNonQuery()
 
                         If (lInserted Mod 100) = 0 Then
                             lSqliteCommand.Transaction.Commit()
@@ -1296,8 +1317,8 @@ Friend Class OptionsDownloadMasters
                             End If
                             lInserted += lSqliteCommand.ExecuteNonQuery()
                         Catch exc As Exception
+                            Logger.WriteLog(exc.Message)
                         End Try
-                        lSqliteCommand.ExecuteNonQuery()
 
                         If (lInserted Mod 100) = 0 Then
                             lSqliteCommand.Transaction.Commit()
@@ -1333,8 +1354,8 @@ Friend Class OptionsDownloadMasters
                             End If
                             lInserted += lSqliteCommand.ExecuteNonQuery()
                         Catch exc As Exception
+                            Logger.WriteLog(exc.Message)
                         End Try
-                        lSqliteCommand.ExecuteNonQuery()
 
                         If (lInserted Mod 100) = 0 Then
                             lSqliteCommand.Transaction.Commit()
@@ -1367,8 +1388,8 @@ Friend Class OptionsDownloadMasters
                             lCommitTransaction = True
                             lInserted += lSqliteCommand.ExecuteNonQuery()
                         Catch exc As Exception
+                            Logger.WriteLog(exc.Message)
                         End Try
-                        lSqliteCommand.ExecuteNonQuery()
 
                         If (lInserted Mod 100) = 0 Then
                             lSqliteCommand.Transaction.Commit()
@@ -1392,6 +1413,7 @@ Friend Class OptionsDownloadMasters
         Catch exx As Exception
             Throw exx
         Finally
+            If Not lSqliteCommand Is Nothing Then lSqliteCommand.Dispose()
             CloseConnection()
         End Try
     End Sub

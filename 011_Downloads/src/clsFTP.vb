@@ -183,6 +183,8 @@ Public Class clsFTP
     Public Sub downloadFileTroughFtp()
 
         RemoteFileContents = New Byte() {}
+        Dim response As FtpWebResponse = Nothing
+        Dim responseStream As Stream = Nothing
         Try
             ' Contains, not StartsWith, so a host that holds the prefix text anywhere is left
             ' unchanged.
@@ -198,7 +200,10 @@ Public Class clsFTP
 
             ' The size comes from a separate request, so it can differ from the bytes actually
             ' read if the file changes between the two calls.
-            Dim fileSize As Integer = CInt(req.GetResponse().ContentLength)
+            Dim fileSize As Integer
+            Using sizeResponse As WebResponse = req.GetResponse()
+                fileSize = CInt(sizeResponse.ContentLength)
+            End Using
 
             RaiseEvent EInitialize(RemoteFileName)
             Dim intDownloadRateInPercent As Integer
@@ -211,9 +216,9 @@ Public Class clsFTP
             req.UseBinary = True
             req.KeepAlive = False
 
-            Dim response As FtpWebResponse = (TryCast(req.GetResponse(), FtpWebResponse))
+            response = (TryCast(req.GetResponse(), FtpWebResponse))
 
-            Dim responseStream As Stream = response.GetResponseStream()
+            responseStream = response.GetResponseStream()
             Dim memStream As New MemoryStream
             Dim buffer As Byte() = New Byte(1023) {}
             While True
@@ -233,7 +238,7 @@ Public Class clsFTP
                 intBytesDLsofar = intBytesDLsofar + bytesRead
                 ' Progress is relative to the size from the first request; 512 of 2048 bytes gives
                 ' 25, and CInt rounds 49.95 to 50.
-                Dim percentage As Double = intBytesDLsofar * 100 / fileSize
+                Dim percentage As Double = CDbl(intBytesDLsofar) * 100 / fileSize
                 intDownloadRateInPercent = CInt(percentage)
                 RaiseEvent EShowDownLoadRate(intDownloadRateInPercent, String.Empty, RemoteFileName)
             End While
@@ -247,6 +252,9 @@ Public Class clsFTP
             ProcessFTPResponse(RemoteFileName)
         Catch Exe As Exception
             RaiseEvent EShowDownLoadStatus(False, L10N.Downloads.strFileFailedDwnldFromFTPsite, RemoteFileName)
+        Finally
+            If responseStream IsNot Nothing Then responseStream.Close()
+            If response IsNot Nothing Then response.Close()
         End Try
     End Sub
 
@@ -266,6 +274,8 @@ Public Class clsFTP
                                      ByVal HttpFileLocation As String)
 
         RemoteFileContents = New Byte() {}
+        Dim response As FtpWebResponse = Nothing
+        Dim responseStream As Stream = Nothing
 
         Try
 
@@ -281,7 +291,10 @@ Public Class clsFTP
             req.UseBinary = True
             req.KeepAlive = True
 
-            Dim fileSize As Integer = CInt(req.GetResponse().ContentLength)
+            Dim fileSize As Integer
+            Using sizeResponse As WebResponse = req.GetResponse()
+                fileSize = CInt(sizeResponse.ContentLength)
+            End Using
 
             Dim intDownloadRateInPercent As Integer
             Dim intBytesDLsofar As Integer = 0
@@ -294,9 +307,9 @@ Public Class clsFTP
             req.UseBinary = True
             req.KeepAlive = False
 
-            Dim response As FtpWebResponse = TryCast(req.GetResponse(), FtpWebResponse)
+            response = TryCast(req.GetResponse(), FtpWebResponse)
 
-            Dim responseStream As Stream = response.GetResponseStream()
+            responseStream = response.GetResponseStream()
             Dim memStream As New MemoryStream
             Dim buffer As Byte() = New Byte(1023) {}
 
@@ -312,7 +325,7 @@ Public Class clsFTP
                 End If
                 memStream.Write(buffer, 0, bytesRead)
                 intBytesDLsofar = intBytesDLsofar + bytesRead
-                Dim percentage As Double = intBytesDLsofar * 100 / fileSize
+                Dim percentage As Double = CDbl(intBytesDLsofar) * 100 / fileSize
                 intDownloadRateInPercent = CInt(percentage)
                 RaiseEvent EShowDownLoadRate(intDownloadRateInPercent, String.Empty, String.Empty)
                 If worker IsNot Nothing Then worker.ReportProgress(intDownloadRateInPercent)
@@ -330,6 +343,9 @@ Public Class clsFTP
             RaiseEvent EShowDownLoadRate(-1, String.Empty, String.Empty)
             If worker IsNot Nothing Then worker.ReportProgress(-1)
             HTTPDownload(filename, HttpFileLocation, worker)
+        Finally
+            If responseStream IsNot Nothing Then responseStream.Close()
+            If response IsNot Nothing Then response.Close()
         End Try
         username = String.Empty
         password = String.Empty

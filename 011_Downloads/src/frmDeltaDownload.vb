@@ -22,6 +22,7 @@ Partial Public Class frmDeltaDownload
    Private mstrScreensNewFileName As String = Constants.General.DATABASE_SCREENS & gstrReleaseDate
    Private mstrMastersNewFileName As String = Constants.General.DATABASE_MASTERS & gstrReleaseDate
    Private mobjGetDataForStocks As DataForStocks.GetDataForStocks = Nothing
+   Private mstrUnZipFileName As String = Nothing
 
    Private mstrHttpScriptFileLocation As String
    Private mstrProxyPassword As String = ""
@@ -209,9 +210,10 @@ Partial Public Class frmDeltaDownload
          ElseIf optHttp.Checked Then
             Task.Factory.StartNew(Sub()
                Control.CheckForIllegalCrossThreadCalls = False
-               DownloadFilesUsingHTTP(False)
-               ' Setting DialogResult closes a dialog that was shown modally.
-               Me.DialogResult = DialogResult.OK
+               Me.Invoke(New Action(Sub()
+                  ' Setting DialogResult closes a dialog that was shown modally.
+                  If DownloadFilesUsingHTTP(False) = String.Empty Then Me.DialogResult = DialogResult.OK
+               End Sub))
             End Sub)
          ElseIf optPartial.Checked Then
             Task.Factory.StartNew(Sub()
@@ -281,7 +283,9 @@ Partial Public Class frmDeltaDownload
                 & "[Download URL] text box of Tools.INI.", _
                 String.Empty, GUI.Constants.MY_TITLE, _
                 CommonDialog.CustomDialogIcons.exclamation)
-            Return String.Empty
+            Me.Cursor = Cursors.Default
+            btnDownload.Enabled = True
+            Return "Error occured while downloding Master file. Error occured while downloding Screens file."
          End If
 
          web = New WebClient()
@@ -324,7 +328,7 @@ Partial Public Class frmDeltaDownload
                If File.Exists(mstrMastersFileName) Then File.SetAttributes(mstrMastersFileName, FileAttributes.Normal)
                If File.Exists(mstrDbMastersNewFileName) Then File.SetAttributes(mstrDbMastersNewFileName, FileAttributes.Normal)
                If File.Exists(mstrMastersNewFileName) Then File.SetAttributes(mstrMastersNewFileName, FileAttributes.Normal)
-               If File.Exists(mstrDbMastersNewFileName) Then
+               If File.Exists(mstrDbMastersNewFileName) AndAlso Not String.Equals(mstrDbMastersNewFileName, mstrMastersNewFileName, StringComparison.OrdinalIgnoreCase) Then
                   If File.Exists(mstrMastersNewFileName) Then File.Delete(mstrMastersNewFileName)
                   Try
                      File.Move(mstrDbMastersNewFileName, mstrMastersNewFileName)
@@ -332,7 +336,8 @@ Partial Public Class frmDeltaDownload
                      CommonDialog.MyMessage.Show("Error occured while renaming the file.", _
                                                  String.Empty, Me.Text, CommonDialog.CustomDialogIcons.exclamation)
                      Me.Cursor = Cursors.Default
-                     Return String.Empty
+                     btnDownload.Enabled = True
+                     Return "Error occured while downloding Master file."
                   End Try
                End If
 
@@ -384,13 +389,18 @@ Partial Public Class frmDeltaDownload
                   If File.Exists(mstrScreensFileName) Then File.SetAttributes(mstrScreensFileName, FileAttributes.Normal)
                   If File.Exists(mstrDbScreensNewFileName) Then File.SetAttributes(mstrDbScreensNewFileName, FileAttributes.Normal)
                   If File.Exists(mstrScreensNewFileName) Then File.SetAttributes(mstrScreensNewFileName, FileAttributes.Normal)
-                  If File.Exists(mstrDbScreensNewFileName) Then
+                  If File.Exists(mstrDbScreensNewFileName) AndAlso Not String.Equals(mstrDbScreensNewFileName, mstrScreensNewFileName, StringComparison.OrdinalIgnoreCase) Then
                      If File.Exists(mstrScreensNewFileName) Then File.Delete(mstrScreensNewFileName)
                      File.Move(mstrDbScreensNewFileName, mstrScreensNewFileName)
                   End If
 
                   If File.Exists(mstrScreensFileName) Then
-                     If Not UnZip() Then blnResult = False
+                     mstrUnZipFileName = mstrScreensFileName
+                     Try
+                        If Not UnZip() Then blnResult = False
+                     Finally
+                        mstrUnZipFileName = Nothing
+                     End Try
                   End If
 
                   Me.Cursor = Cursors.Default
@@ -422,7 +432,8 @@ Partial Public Class frmDeltaDownload
       Catch ex As Exception
          Me.Cursor = Cursors.Default
          btnDownload.Enabled = True
-         CommonDialog.MyMessage.Show("Download Error: ", String.Empty, GUI.Constants.MY_TITLE, CommonDialog.CustomDialogIcons.error)
+         If strMsg = String.Empty Then strMsg = "Error occured while downloding Master file. Error occured while downloding Screens file."
+         CommonDialog.MyMessage.Show("Download Error: " & ex.Message, String.Empty, GUI.Constants.MY_TITLE, CommonDialog.CustomDialogIcons.error)
       End Try
 
       Return strMsg
@@ -434,7 +445,7 @@ Partial Public Class frmDeltaDownload
    Public Function UnZip() As Boolean
       Dim objOutputStream As FileStream = Nothing
 
-      Dim objFstrmIn As New FileStream(mstrMastersFileName, FileMode.Open, FileAccess.Read)
+      Dim objFstrmIn As New FileStream(If(mstrUnZipFileName, mstrMastersFileName), FileMode.Open, FileAccess.Read)
       Dim objZipIn As New ZipInputStream(objFstrmIn)
       Dim intFileSize As Integer
       Dim bufferToWriteIn(1023) As Byte
@@ -478,12 +489,15 @@ Partial Public Class frmDeltaDownload
                      intFileSize = objZipIn.Read(bufferToWriteIn, 0, bufferToWriteIn.Length)
                      objOutputStream.Write(bufferToWriteIn, 0, intFileSize)
                   Loop While intFileSize > 0
+                  objOutputStream.Close()
                End If
 
                objZipEntry = objZipIn.GetNextEntry()
             Catch exReadForFiles As Exception
                Logger.WriteLog("Error in reading the file[" & objZipEntry.Name)
                UnZip = False
+               If Not objOutputStream Is Nothing Then objOutputStream.Close()
+               objZipEntry = objZipIn.GetNextEntry()
             End Try
          End While
       Catch exRead As Exception
@@ -555,7 +569,7 @@ Partial Public Class frmDeltaDownload
             objClsFtp.Dispose()
             objClsFtp = Nothing
          End If
-         objClsFtp = New clsFTP()
+         objClsFtp = New clsFTP(pstrFtpServer, pstrFtpPath, pstrFtpUserName, pstrFtpPassword, 0, pstrFtpFileName, System.Windows.Forms.Application.StartupPath)
          mhtbFtpInstances.Add(SCREEN_FILE, objClsFtp)
          AddHandler objClsFtp.EInitialize, AddressOf Me.Downloading
          AddHandler objClsFtp.EShowDownLoadRate, AddressOf Me.InstantaneousDownloadRate
@@ -666,6 +680,7 @@ Partial Public Class frmDeltaDownload
                   If strErrorMsg.IndexOf("Error occured while downloding Master file.") > -1 Then
                      lblMstrsDownloadStatus.ForeColor = Color.Red
                      lblMstrsDownloadStatus.Text = "Error occur during downloading Master file"
+                  Else
                      pblnDeleted = True
                   End If
                Else
@@ -683,7 +698,7 @@ Partial Public Class frmDeltaDownload
                lblScreensDownloadStatus.Location = New System.Drawing.Point(47, 190)
                If Not pblnDeleted Then
                   strErrorMsg = DownloadFilesUsingHTTP(True, "SCREEN")
-                  If strErrorMsg.IndexOf("error") > -1 Then
+                  If strErrorMsg.IndexOf("error", StringComparison.OrdinalIgnoreCase) > -1 Then
                      lblScreensDownloadStatus.ForeColor = Color.Red
                      lblScreensDownloadStatus.Text = "Error occur during downloading Screens file"
                   End If

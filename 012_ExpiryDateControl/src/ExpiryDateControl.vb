@@ -121,7 +121,7 @@ Partial Public Class ExpiryDateControl
         Me.cmbExpiryDate.Items.Add(ldatFirstCycle.ToString(lstrFormat))
 
         If blnSelectFirstExpiryDate = True Then
-            Me.cmbExpiryDate.SelectedIndex = 1
+            Me.cmbExpiryDate.SelectedIndex = 0
         End If
 
     End Sub

@@ -111,6 +111,7 @@ Public Class frmExport
                 ExportListView(objCurSheet, LVCtl1, lstColumnHeader, 2, CurCaptionCol)
                 ExportListViewData(objCurSheet, LVCtl1, 2)
                 If Not LVCtl2 Is Nothing Then
+                    DeleteLVHeaderCells(objCurSheet, lstColumnHeader, 2, 2 + CurCaptionCol)
                     lstColumnHeader.Clear()
                     ' The second list starts five rows past the first list's item count. With 10
                     ' items, data ends at row 12, row 14 holds the second title and row 15 its
@@ -119,6 +120,8 @@ Public Class frmExport
                     Dim aCol As Short = 0
                     ExportListView(objCurSheet, LVCtl2, lstColumnHeader, CurCaptionCol, aCol)
                     ExportListViewData(objCurSheet, LVCtl2, CurCaptionCol)
+                    DeleteLVHeaderCells(objCurSheet, lstColumnHeader, CurCaptionCol, CurCaptionCol + aCol)
+                    lstColumnHeader.Clear()
                 End If
                 DeleteLVHeaderColumns(objCurSheet, lstColumnHeader)
 
@@ -218,7 +221,7 @@ Public Class frmExport
                 For jS As Short = 0 To NumColumns - 1
                     If objLV.Columns.Item(jS).Width() > 0 Then
                         ' Items with no more than one sub-item stay as a blank row.
-                        If objLV.Items.Item([iS]).SubItems.Count() > 1 Then ' Neu so Item lon hon 1 thi moi them moi
+                        If objLV.Items.Item([iS]).SubItems.Count() > 1 AndAlso jS < objLV.Items.Item([iS]).SubItems.Count() Then ' Neu so Item lon hon 1 thi moi them moi
                             Value = objLV.Items.Item([iS]).SubItems.Item(jS).Text
                             objCurSheet.Cells(iRow, jS + 1).Value = Value
                             objCurSheet.Rows(iRow).Font.Color = System.Drawing.ColorTranslator.ToOle(objLV.Items.Item([iS]).ForeColor())
@@ -259,6 +262,12 @@ Public Class frmExport
         Next
         lstColumnHeader.Clear()
         lstColumnHeader = Nothing
+    End Sub
+    Private Sub DeleteLVHeaderCells(ByRef objCurSheet As Object, ByVal lstColumnHeader As ArrayList, ByVal iFirstRow As Integer, ByVal iLastRow As Integer)
+        For j As Integer = 0 To lstColumnHeader.Count() - 1
+            Dim iCol As Integer = CInt(lstColumnHeader.Item(j)) - j
+            objCurSheet.Range(objCurSheet.Cells(iFirstRow, iCol), objCurSheet.Cells(iLastRow, iCol)).Delete(-4159)
+        Next
     End Sub
     Private Sub ToWord()
         ' Same marshalling as ToExcel: the worker waits while the UI thread builds the document.

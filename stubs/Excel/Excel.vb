@@ -285,6 +285,14 @@ Namespace Microsoft.Office.Interop.Excel
             End Get
         End Property
 
+        ''' <summary>The block of cells from one cell to another.</summary>
+        Public ReadOnly Property Range(ByVal Cell1 As Object, ByVal Cell2 As Object) As Range
+            Get
+                Dim objFrom As Range = DirectCast(Cell1, Range), objTo As Range = DirectCast(Cell2, Range)
+                Return New Range(Me, objFrom.mintRow1, objFrom.mintColumn1, objTo.mintRow2, objTo.mintColumn2)
+            End Get
+        End Property
+
         Friend Function RowFont(ByVal pintRow As Integer) As Font
             If Not mobjRowFonts.ContainsKey(pintRow) Then mobjRowFonts(pintRow) = New Font()
             Return mobjRowFonts(pintRow)
@@ -295,13 +303,16 @@ Namespace Microsoft.Office.Interop.Excel
             Return mobjRowInteriors(pintRow)
         End Function
 
-        ''' <summary>Removes a column; the columns right of it move one to the left.</summary>
-        Friend Sub DeleteColumn(ByVal pintColumn As Integer)
+        ''' <summary>
+        ''' Removes a column, or its cells in rows pintRow1 to pintRow2; the cells right of them move
+        ''' one to the left.
+        ''' </summary>
+        Friend Sub DeleteColumn(ByVal pintColumn As Integer, Optional ByVal pintRow1 As Integer = 0, Optional ByVal pintRow2 As Integer = Integer.MaxValue)
             Dim objMoved As New Dictionary(Of Long, CellData)
             For Each lkvCell In mobjCells
                 Dim lintRow As Integer = CInt(lkvCell.Key \ 100000L)
                 Dim lintColumn As Integer = CInt(lkvCell.Key Mod 100000L)
-                If lintColumn < pintColumn Then
+                If lintColumn < pintColumn OrElse lintRow < pintRow1 OrElse lintRow > pintRow2 Then
                     objMoved(lkvCell.Key) = lkvCell.Value
                 ElseIf lintColumn > pintColumn Then
                     objMoved(Key(lintRow, lintColumn - 1)) = lkvCell.Value
@@ -319,7 +330,7 @@ Namespace Microsoft.Office.Interop.Excel
     ''' </summary>
     Public Class Range
         Private ReadOnly mobjSheet As Worksheet
-        Private ReadOnly mintRow1, mintColumn1, mintRow2, mintColumn2 As Integer
+        Friend ReadOnly mintRow1, mintColumn1, mintRow2, mintColumn2 As Integer
 
         Friend Sub New(ByVal pobjSheet As Worksheet, ByVal pintRow1 As Integer, ByVal pintColumn1 As Integer, ByVal pintRow2 As Integer, ByVal pintColumn2 As Integer)
             mobjSheet = pobjSheet
@@ -383,9 +394,18 @@ Namespace Microsoft.Office.Interop.Excel
             Return True
         End Function
 
-        ''' <summary>Deleting a whole column moves the columns right of it to the left.</summary>
+        ''' <summary>
+        ''' Deleting a whole column moves the columns right of it to the left; deleting a block of
+        ''' cells moves the cells right of it in its rows to the left (xlShiftToLeft, the shift the
+        ''' program asks for).
+        ''' </summary>
         Public Function Delete(Optional ByVal Shift As Object = Nothing) As Object
             If mintRow1 = 0 AndAlso mintColumn1 > 0 Then mobjSheet.DeleteColumn(mintColumn1)
+            If mintRow1 > 0 AndAlso mintColumn1 > 0 Then
+                For lintColumn As Integer = mintColumn1 To mintColumn2
+                    mobjSheet.DeleteColumn(mintColumn1, mintRow1, mintRow2)
+                Next
+            End If
             Return True
         End Function
 

@@ -147,14 +147,14 @@ Public Class frmreports
 
             arrReportValues(4) = dtpto.Value.Date.ToString(DateFormat)
 
+            ' Clearing happens before the fetch and parse. If either one throws, the report shows
+            ' no rows.
+            dtReports.Rows.Clear()
+
             '// get data from server
             strAuditReportData = objGetDataForStocks.GetDataFromServer(CODE_INPUTPARAMETERS_PARAMVALUECOMBOREPORT, arrGetReportData, arrReportValues, blnIsAllRecords, Nothing)
             '// convert string to Record Object
             objDataForRenmeRio = New RecordHelper(strAuditReportData)
-
-            ' Clearing happens after the fetch and parse. If either one throws, the previous rows
-            ' stay and are shown again.
-            dtReports.Rows.Clear()
 
             ' Record 0 is a status header, and rows are built only when its first field equals
             ' CODE_YES. Otherwise the table stays cleared and the report shows no rows.
@@ -169,8 +169,8 @@ Public Class frmreports
 
                     Dim adrData As DataRow = dtReports.NewRow
 
-                    adrData.Item(ColException) = objDataForRenmeRio.getField(i, 1)                       ' SessionID
-                    adrData.Item(ColTraceTime) = objDataForRenmeRio.getField(i, 2)                       ' IP Address
+                    adrData.Item(ColSessionId) = objDataForRenmeRio.getField(i, 1)                       ' SessionID
+                    adrData.Item(ColIPAddress) = objDataForRenmeRio.getField(i, 2)                       ' IP Address
                     adrData.Item(ColTraceDate) = objDataForRenmeRio.getField(i, 4)                       ' Traced Date
 
                     ' Non-blank fields are appended in the order 5, 6, 7, 8, 11, 9, 10. Fields 11

@@ -62,6 +62,8 @@ Public Class clsDownLoadVersion
         mblnSuccessFullDownload = False
         ReDim downloadedData(-1)
 
+        Dim ftpResponse As FtpWebResponse = Nothing
+        Dim dataStream As Stream = Nothing
         Try
             Application.DoEvents()
             If mstrFtpServer.Contains("//") = False Then
@@ -75,7 +77,10 @@ Public Class clsDownLoadVersion
             ftpRequest.UsePassive = True
             ftpRequest.UseBinary = True
             ftpRequest.KeepAlive = True
-            Dim intFileSize As Integer = CInt(ftpRequest.GetResponse().ContentLength)
+            Dim intFileSize As Integer
+            Using sizeResponse As WebResponse = ftpRequest.GetResponse()
+                intFileSize = CInt(sizeResponse.ContentLength)
+            End Using
             If intFileSize <= 0 Then
                 RaiseEvent EShowDownLoadStatus(False, "Error While Downloading ")
                 System.Diagnostics.Debug.WriteLine("Version Download Error : Unable to Unlock Component")
@@ -95,8 +100,8 @@ Public Class clsDownLoadVersion
             ftpRequest.UseBinary = True
             ftpRequest.KeepAlive = False
 
-            Dim ftpResponse As FtpWebResponse = TryCast(ftpRequest.GetResponse(), FtpWebResponse)
-            Dim dataStream As Stream = ftpResponse.GetResponseStream()
+            ftpResponse = TryCast(ftpRequest.GetResponse(), FtpWebResponse)
+            dataStream = ftpResponse.GetResponseStream()
 
             Dim ms As New MemoryStream()
             Dim Reply(4096) As Byte
@@ -113,7 +118,7 @@ Public Class clsDownLoadVersion
                 ms.Write(Reply, 0, bytesRead)
                 ByteCount += bytesRead
 
-                Dim percent As Integer = (ByteCount * 100 / intFileSize)
+                Dim percent As Integer = (CLng(ByteCount) * 100 / intFileSize)
                 RaiseEvent EShowDownLoadRate(percent, CStr(ByteCount))
             Loop
             downloadedData = ms.ToArray()
@@ -127,6 +132,9 @@ Public Class clsDownLoadVersion
             blnStatus = False
             RaiseEvent EShowDownLoadStatus(False, "Error While Downloading ")
             System.Diagnostics.Debug.WriteLine("Error in DownloadFileThroughFTP Application_Version4.zip " & ex.Message.ToString())
+        Finally
+            If Not dataStream Is Nothing Then dataStream.Close()
+            If Not ftpResponse Is Nothing Then ftpResponse.Close()
         End Try
         If blnStatus Then
             RaiseEvent EShowDownLoadStatus(True, "CLOSE")
@@ -227,6 +235,7 @@ Public Class clsDownLoadVersion
                     End If
                 Catch err As Exception
                     Trace.WriteLine(" Error while unzipping the file  " & zipEntry.Name)
+                    FoundException = err
                 Finally
                     If Not OutputStream Is Nothing Then
                         OutputStream.Close()

@@ -22,11 +22,17 @@ Public Class frmUpgardeVersion
         AddHandler mobjDownLoadVersion.EshowIndividualFileDownloadProgrs, AddressOf showIndividualFileDownloadProgrs
 
         If File.Exists(Application.StartupPath & "\Login.JPG") = True Then
-            Me.pnlImage.BackgroundImage = New Bitmap(New Bitmap(Application.StartupPath & "\Login.JPG"), pnlImage.DisplayRectangle.Width, pnlImage.DisplayRectangle.Height)
+            Using bmpLogin As New Bitmap(Application.StartupPath & "\Login.JPG")
+                Me.pnlImage.BackgroundImage = New Bitmap(bmpLogin, pnlImage.DisplayRectangle.Width, pnlImage.DisplayRectangle.Height)
+            End Using
         End If
     End Sub
 
     Private Sub InitializeDownload()
+        If Me.InvokeRequired Then
+            Me.Invoke(New MethodInvoker(AddressOf InitializeDownload))
+            Return
+        End If
         Control.CheckForIllegalCrossThreadCalls = False
         Me.lblDownLoadRate.Visible = True
         lblDownLoadRate.Text = "Initializing...."
@@ -86,6 +92,10 @@ Public Class frmUpgardeVersion
         End If
     End Sub
     Private Sub ShowIndividualFileDownload(ByVal pintFileCount As Int16)
+        If Me.InvokeRequired Then
+            Me.Invoke(New Action(Of Int16)(AddressOf ShowIndividualFileDownload), pintFileCount)
+            Return
+        End If
         Control.CheckForIllegalCrossThreadCalls = False
         Try
             lblDownLoadRate.Text = "Unable to UnZip.Downloading Individual files......"
@@ -97,6 +107,10 @@ Public Class frmUpgardeVersion
         End Try
     End Sub
     Private Sub showIndividualFileDownloadProgrs(ByVal pintFileCount As Int16)
+        If Me.InvokeRequired Then
+            Me.Invoke(New Action(Of Int16)(AddressOf showIndividualFileDownloadProgrs), pintFileCount)
+            Return
+        End If
         Control.CheckForIllegalCrossThreadCalls = False
         Try
             prgDownloadRate.Value = pintFileCount
@@ -150,13 +164,19 @@ Public Class frmUpgardeVersion
                         File.SetAttributes("Application_Version4.zip", FileAttributes.Normal)
                     End If
                     If (File.Exists("Application_Version4.zip")) Then
+                        ' An unzip that fails reports it through this result: its failure event would
+                        ' start this HTTP download again.
+                        RemoveHandler clsDownLoadVersion.EShowDownLoadStatus, AddressOf ShowDownLoadStatus
                         If (clsDownLoadVersion.UnZip("Application_Version4.zip", 1024)) Then
                         Else
                             blnTemp = False
                         End If
+                        AddHandler clsDownLoadVersion.EShowDownLoadStatus, AddressOf ShowDownLoadStatus
                     End If
                     Cursor = Cursors.Default
-                    MessageBox.Show("Successfully Updated ", gstrTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    If blnTemp Then
+                        MessageBox.Show("Successfully Updated ", gstrTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    End If
                 End If
             Catch ex As Exception
                 blnTemp = False

@@ -14,6 +14,7 @@ Module startUp
     Public gstrProxyPassword As String
     Public gblnRollBack As Boolean
     Public gstrBackUpPath As String = System.Windows.Forms.Application.StartupPath + "\" + "BackUp"
+    Private mblnCopyFailed As Boolean
 
     Private Function IsInDesignerMode() As Boolean
         Dim strName As String
@@ -130,7 +131,8 @@ Module startUp
 
 
         Catch ex As Exception
-
+            Trace.WriteLine("Error in CreateBackUpFolder " & ex.Message)
+            Throw
         End Try
     End Sub
     Private Sub CopyFileNDirectories(ByVal pstrPath As String, ByVal pobjDirectory As DirectoryInfo)
@@ -145,6 +147,7 @@ Module startUp
                 Try
                     objEachFile.CopyTo(pstrPath + "\" + objEachFile.Name, True)
                 Catch ex As Exception
+                    mblnCopyFailed = True
                     Trace.WriteLine("Error while copying the File " & objEachFile.Name & "  to " & pstrPath & " ; beacause " & ex.Message)
                 End Try
             Next
@@ -164,6 +167,7 @@ Module startUp
 ExitFor:
             Next
         Catch ex As Exception
+            mblnCopyFailed = True
             Trace.WriteLine("Error in CopyFileNDirectories " & ex.Message)
 
             Trace.WriteLine("Error in CopyFileNDirectories " & ex.Message)
@@ -173,9 +177,14 @@ ExitFor:
     Public Sub RollBackVersion()
         If Directory.Exists(gstrBackUpPath) Then
 
+            mblnCopyFailed = False
             CopyFileNDirectories(Application.StartupPath, New DirectoryInfo(gstrBackUpPath))
 
-            MessageBox.Show("RollBack Completed. Please Relogin into the Application. ", "RollBack Version", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            If mblnCopyFailed Then
+                MessageBox.Show("RollBack could not be completed. Some files were not restored. ", "RollBack Version", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Else
+                MessageBox.Show("RollBack Completed. Please Relogin into the Application. ", "RollBack Version", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            End If
         Else
             'No need to Inform user that Backup folder is not there.
             Trace.WriteLine("Failed to RollBack the Version as there is no BackUp Folder.")

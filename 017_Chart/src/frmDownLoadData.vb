@@ -144,27 +144,34 @@ Public Class frmDownLoadData
             Exit Sub
         End If
 
-        Dim lintExchangeId As Integer = mobjBusinessLogic.EMS.GetExchangeId(cboExchange.Text)
-        Dim lintMarketId As Integer = mobjBusinessLogic.EMS.GetMarketId(cboMarket.Text)
-
         Try
 
             Me.Invoke(ShowStatus, "Searching", True)
             Me.Invoke(New delShowStatus(AddressOf ShowHideDownLoadBtn), "", False)
-            If lintMarketId = General.MKT_EQUITY_VALUE Then
-                SearchSecurities(lintExchangeId, lintMarketId, txtSymbol.Text, cboSeries.Text)
-            Else
-                SearchContract(lintExchangeId, lintMarketId, cboInstType.Text, cboOptionType.Text, ctlExpiryDate.ExpiryDate, txtSymbol.Text)
-            End If
+            Me.Invoke(New MethodInvoker(AddressOf SearchOnUIThread))
         Catch ex As Exception
         Finally
             Me.Invoke(ShowStatus, "", False)
             Me.Invoke(New delShowStatus(AddressOf ShowHideDownLoadBtn), "", True)
             ' While mobjPrgBarThread still refers to the thread running this method, this aborts
             ' it with a ThreadAbortException, so it must stay the last step.
-            stopPrgThread()
+            If mobjPrgBarThread Is System.Threading.Thread.CurrentThread Then stopPrgThread()
         End Try
 
+    End Sub
+
+    ''' <summary>
+    ''' Reads the combos and fills the list view. Called through Me.Invoke so it runs on the UI thread.
+    ''' </summary>
+    Private Sub SearchOnUIThread()
+        Dim lintExchangeId As Integer = mobjBusinessLogic.EMS.GetExchangeId(cboExchange.Text)
+        Dim lintMarketId As Integer = mobjBusinessLogic.EMS.GetMarketId(cboMarket.Text)
+
+        If lintMarketId = General.MKT_EQUITY_VALUE Then
+            SearchSecurities(lintExchangeId, lintMarketId, txtSymbol.Text, cboSeries.Text)
+        Else
+            SearchContract(lintExchangeId, lintMarketId, cboInstType.Text, cboOptionType.Text, ctlExpiryDate.ExpiryDate, txtSymbol.Text)
+        End If
     End Sub
 
     ''' <summary>
@@ -238,6 +245,7 @@ Public Class frmDownLoadData
                 ' 1=1 keeps the WHERE text non-empty, so each later length check is always true
                 ' and every filter is joined with AND, except the OR group below.
                 lstrWhereClause.Append(" WHERE 1=1 ")
+                Dim lintCompanyStart As Integer = lstrWhereClause.Length
 
                 If pstrCompanyName.Trim.Length > 0 Then
                     If lstrWhereClause.ToString.Trim.Length > 0 Then lstrWhereClause.Append(" AND ")
@@ -252,6 +260,7 @@ Public Class frmDownLoadData
                     lstrWhereClause.Append(" ) ")
                 End If
 
+                Dim lstrCompanyFilter As String = lstrWhereClause.ToString(lintCompanyStart, lstrWhereClause.Length - lintCompanyStart)
                 If pstrSymbol.Trim.Length > 0 Then
                     If lstrWhereClause.ToString.Trim.Length > 0 Then lstrWhereClause.Append(" AND ")
                     lstrWhereClause.Append(" ( ")
@@ -263,6 +272,7 @@ Public Class frmDownLoadData
                     End If
                     lstrWhereClause.Append(" ) ")
                 End If
+                Dim lintFilterStart As Integer = lstrWhereClause.Length
 
                 If pstrSeries.Trim.Length > 0 Then
                     If lstrWhereClause.ToString.Trim.Length > 0 Then lstrWhereClause.Append(" AND ")
@@ -286,9 +296,10 @@ Public Class frmDownLoadData
                 End If
 
                 ' AND binds tighter than OR in SQL, so this group is an alternative to every
-                ' earlier condition. Rows whose BscScripCode starts with the typed text are
-                ' returned whatever the series or exchange filter says.
+                ' earlier condition. It repeats the company, series and exchange filters, so only
+                ' the symbol condition is replaced by the BscScripCode match.
                 If pstrSymbol.Trim.Length > 0 Then
+                    Dim lstrOtherFilters As String = lstrCompanyFilter & lstrWhereClause.ToString(lintFilterStart, lstrWhereClause.Length - lintFilterStart)
                     If lstrWhereClause.ToString.Trim.Length > 0 Then lstrWhereClause.Append(" OR ")
                     lstrWhereClause.Append(" ( ")
                     lstrWhereClause.Append(" BscScripCode LIKE '" & pstrSymbol.Replace("'", "''") & "%' ")
@@ -296,6 +307,7 @@ Public Class frmDownLoadData
                         If lstrWhereClause.ToString.Trim.Length > 0 Then lstrWhereClause.Append(" AND ")
                         lstrWhereClause.Append(ZALVITROSecurityBean.f_GroupName & " LIKE '" & pstrZALVITROGroupName.Replace("'", "''") & "%'")
                     End If
+                    lstrWhereClause.Append(lstrOtherFilters)
                     lstrWhereClause.Append(" ) ")
                 End If
 
@@ -344,6 +356,7 @@ Public Class frmDownLoadData
         lSQLCmd.CommandType = CommandType.Text
         lSQLCmd.CommandText = pstrQuery
         lobjSQLDataReader = lSQLCmd.ExecuteReader()
+        Try
 
         Dim lobjItem As ListViewItem
 
@@ -393,6 +406,10 @@ Public Class frmDownLoadData
                 lvwSearchedContracts.Items.Add(lobjItem)
             End If
         Loop
+        Finally
+            lobjSQLDataReader.Close()
+            lSQLCmd.Dispose()
+        End Try
     End Sub
 
     ''' <summary>
@@ -493,6 +510,7 @@ Public Class frmDownLoadData
             lobjSQLCmd.Connection = mobjSQLLiteCon
             lobjSQLCmd.CommandText = pstrQuery.Trim
             Dim lobjSQLDataReader As Finisar.SQLite.SQLiteDataReader = lobjSQLCmd.ExecuteReader()
+            Try
             Dim lobjMyContractFieldName As Utilities.MyContractFieldName = mobjBusinessLogic.ScriptDetails.MyContractFieldNameColl(pintExchangeID, pintMarketId)
 
             Do While lobjSQLDataReader.Read()
@@ -555,6 +573,10 @@ Public Class frmDownLoadData
                     lvwSearchedContracts.Items.Add(lobjItem)
                 End If
             Loop
+            Finally
+                lobjSQLDataReader.Close()
+                lobjSQLCmd.Dispose()
+            End Try
         Catch ex As Exception
 
         End Try
@@ -674,6 +696,7 @@ Public Class frmDownLoadData
                         End If
                     Next
                 End If
+                If mobjTokenList.Count = 0 Then onNoDataFound()
             Else
                 ShowMessageBox("Select any Symbol", "Chart", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             End If
@@ -795,6 +818,10 @@ Public Class frmDownLoadData
     ''' combos.
     ''' </summary>
     Private Sub onNoDataFound(Optional ByVal pstrMsg As String = "No Data Found")
+        If Me.InvokeRequired Then
+            Me.Invoke(New Action(Of String)(AddressOf onNoDataFound), pstrMsg)
+            Exit Sub
+        End If
         ShowMessageBox(pstrMsg, "Chart", _
                         MessageBoxButtons.OK, MessageBoxIcon.Error)
         EnableDisableCntrls(True)

@@ -58,7 +58,7 @@ Module modStartUp
         If gfrmMdiMain IsNot Nothing AndAlso gfrmMdiMain.TopMost Then
             gfrmMdiMain.IsTop.PerformClick()
         End If
-        System.Windows.Forms.MessageBox.Show(text, caption, buttons, icon)
+        Return System.Windows.Forms.MessageBox.Show(text, caption, buttons, icon)
     End Function
 
     Public Sub StartDebuging()
@@ -316,13 +316,16 @@ Module modStartUp
             If File.Exists(Application.StartupPath & mstrDataFile) Then
                 stream = New FileStream(Application.StartupPath & mstrDataFile, FileMode.Open)
                 formatter = New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
-                mobjBusinessLogic = CType(formatter.Deserialize(stream), BusinessLogic)
-                If Not stream Is Nothing Then
-                    stream.Flush()
+                Try
+                    mobjBusinessLogic = CType(formatter.Deserialize(stream), BusinessLogic)
+                Finally
+                    If Not stream Is Nothing Then
+                        stream.Flush()
 
-                    stream.Close()
-                    stream = Nothing
-                End If
+                        stream.Close()
+                        stream = Nothing
+                    End If
+                End Try
 
             End If
 

@@ -102,7 +102,7 @@ Public Partial Class SignalStrengthControl
                 CloseLight(mobjGradientNames(Lights.Red), mstrSpeed)
                 CloseLight(mobjGradientNames(Lights.Yellow), mstrSpeed)
 
-            ElseIf (mlngSpeed >= Speed.Fine And mlngSpeed <= Speed.Good) Then
+            Else
 
                 ShowLight(mobjGradientNames(Lights.Yellow), mstrSpeed, mobjGradientColors(Lights.Yellow))
 

@@ -78,7 +78,7 @@ Public Class ContractSearchController
         ' MKT_DERIVATIVE_VALUE.
         If LocalDbUtility.DoesTableExist(TABLE_BSECONTRACTS, UtilitiesHelper.UtilityScript.MastersConnection) = True Then
             If processSQL = True Then
-                sb.Append(",")
+                sb.Append(";CREATE TABLE IF NOT EXISTS ""optimizetreenmce"" (")
             End If
             processSQL = True
             sb.Append("""ID"" integer ")
@@ -104,7 +104,7 @@ Public Class ContractSearchController
         ' ZALVITRO currency contracts. The pair is EX_ZALVITRO_VALUE with MKT_CURRENCY_VALUE.
         If LocalDbUtility.DoesTableExist(TABLE_BSECURRENCY_CONTRACTS, UtilitiesHelper.UtilityScript.MastersConnection) = True Then
             If processSQL = True Then
-                sb.Append(",")
+                sb.Append(";CREATE TABLE IF NOT EXISTS ""optimizetreenmce"" (")
             End If
             processSQL = True
             sb.Append("""ID"" integer ")
@@ -131,7 +131,7 @@ Public Class ContractSearchController
         ' pair OptimizeTreeNodesForEQD appends for this table.
         If LocalDbUtility.DoesTableExist(TABLE_GBOTCONTRACTS, UtilitiesHelper.UtilityScript.MastersConnection) = True Then
             If processSQL = True Then
-                sb.Append(",")
+                sb.Append(";CREATE TABLE IF NOT EXISTS ""optimizetreenmce"" (")
             End If
             processSQL = True
             sb.Append("""ID"" integer ")
@@ -158,7 +158,7 @@ Public Class ContractSearchController
         ' MCX commodity contracts. The pair is EX_MCX_VALUE with MKT_COMMODITIES_VALUE.
         If LocalDbUtility.DoesTableExist(TABLE_MCXCONTRACTS, UtilitiesHelper.UtilityScript.MastersConnection) = True Then
             If processSQL = True Then
-                sb.Append(",")
+                sb.Append(";CREATE TABLE IF NOT EXISTS ""optimizetreenmce"" (")
             End If
             processSQL = True
             sb.Append("""ID"" integer ")
@@ -186,7 +186,7 @@ Public Class ContractSearchController
         ' MarketType tells them apart.
         If LocalDbUtility.DoesTableExist(TABLE_MCXCURRENCY_CONTRACTS, UtilitiesHelper.UtilityScript.MastersConnection) = True Then
             If processSQL = True Then
-                sb.Append(",")
+                sb.Append(";CREATE TABLE IF NOT EXISTS ""optimizetreenmce"" (")
             End If
             processSQL = True
             sb.Append("""ID"" integer ")
@@ -212,7 +212,7 @@ Public Class ContractSearchController
         ' NCDEX commodity contracts. The pair is EX_NCDEX_VALUE with MKT_COMMODITIES_VALUE.
         If LocalDbUtility.DoesTableExist(TABLE_NCDEXCONTRACTS, UtilitiesHelper.UtilityScript.MastersConnection) = True Then
             If processSQL = True Then
-                sb.Append(",")
+                sb.Append(";CREATE TABLE IF NOT EXISTS ""optimizetreenmce"" (")
             End If
             processSQL = True
             sb.Append("""ID"" integer ")
@@ -238,7 +238,7 @@ Public Class ContractSearchController
         ' NMCE commodity contracts. The pair is EX_NMCE_VALUE with MKT_COMMODITIES_VALUE.
         If LocalDbUtility.DoesTableExist(TABLE_NMCECONTRACTS, UtilitiesHelper.UtilityScript.MastersConnection) = True Then
             If processSQL = True Then
-                sb.Append(",")
+                sb.Append(";CREATE TABLE IF NOT EXISTS ""optimizetreenmce"" (")
             End If
             processSQL = True
             sb.Append("""ID"" integer ")
@@ -266,7 +266,7 @@ Public Class ContractSearchController
         ' separates the two.
         If LocalDbUtility.DoesTableExist(TABLE_NSECURRENCY_CONTRACTS, UtilitiesHelper.UtilityScript.MastersConnection) = True Then
             If processSQL = True Then
-                sb.Append(",")
+                sb.Append(";CREATE TABLE IF NOT EXISTS ""optimizetreenmce"" (")
             End If
             sb.Append("""ID"" integer ")
             sb.Append(",""InstrumentName"" nvarchar(30)")
@@ -306,6 +306,7 @@ Public Class ContractSearchController
             ' the table was built.
             Infrastructure.Logger.WriteLog("Error while searching for contracts in local db : " + ex.Message)
         Finally
+            If apCmd IsNot Nothing Then apCmd.Dispose()
             apCmd = Nothing
         End Try
 
@@ -336,13 +337,13 @@ Public Class ContractSearchController
             ' The condition appended here uses the same exchange and market pair that
             ' OptimizeTreeNodesForNMCE gives this table as defaults. The two lists must change
             ' together.
+            sb.Append(" SELECT * FROM ")
+            sb.Append(Constants.General.TABLE_CONTRACTS)
             sb.Append(" WHERE ")
             sb.Append(" ExchangeSegment")
             sb.Append(" = '")
             sb.Append(EX_NSE_VALUE & "' AND MarketType='")
             sb.Append(MKT_DERIVATIVE_VALUE & "'")
-            sb.Append(" SELECT * FROM ")
-            sb.Append(Constants.General.TABLE_CONTRACTS)
         End If
 
 
@@ -351,13 +352,13 @@ Public Class ContractSearchController
                 sb.Append(" union ")
             End If
             processSQL = True
+            sb.Append(" SELECT * FROM ")
+            sb.Append(Constants.General.TABLE_BSECONTRACTS)
             sb.Append(" WHERE ")
             sb.Append(" ExchangeSegment")
             sb.Append(" = '")
             sb.Append(EX_ZALVITRO_VALUE & "' AND MarketType='")
             sb.Append(MKT_DERIVATIVE_VALUE & "'")
-            sb.Append(" SELECT * FROM ")
-            sb.Append(Constants.General.TABLE_BSECONTRACTS)
         End If
 
         ' The GBOT table is matched against EX_DGCX_VALUE, the same pairing used in the other two
@@ -367,13 +368,13 @@ Public Class ContractSearchController
                 sb.Append(" union ")
             End If
             processSQL = True
+            sb.Append(" SELECT * FROM ")
+            sb.Append(Constants.General.TABLE_GBOTCONTRACTS)
             sb.Append(" WHERE ")
             sb.Append(" ExchangeSegment")
             sb.Append(" = '")
             sb.Append(EX_DGCX_VALUE & "' AND MarketType='")
             sb.Append(MKT_COMMODITIES_VALUE & "'")
-            sb.Append(" SELECT * FROM ")
-            sb.Append(Constants.General.TABLE_GBOTCONTRACTS)
         End If
 
 
@@ -382,13 +383,13 @@ Public Class ContractSearchController
                 sb.Append(" union ")
             End If
             processSQL = True
+            sb.Append(" SELECT * FROM ")
+            sb.Append(Constants.General.TABLE_MCXCONTRACTS)
             sb.Append(" WHERE ")
             sb.Append(" ExchangeSegment")
             sb.Append(" = '")
             sb.Append(EX_MCX_VALUE & "' AND MarketType='")
             sb.Append(MKT_COMMODITIES_VALUE & "'")
-            sb.Append(" SELECT * FROM ")
-            sb.Append(Constants.General.TABLE_MCXCONTRACTS)
         End If
 
         If LocalDbUtility.DoesTableExist(TABLE_NCDEXCONTRACTS, UtilitiesHelper.UtilityScript.MastersConnection) = True Then
@@ -396,13 +397,13 @@ Public Class ContractSearchController
                 sb.Append(" union ")
             End If
             processSQL = True
+            sb.Append(" SELECT * FROM ")
+            sb.Append(Constants.General.TABLE_NCDEXCONTRACTS)
             sb.Append(" WHERE ")
             sb.Append(" ExchangeSegment")
             sb.Append(" = '")
             sb.Append(EX_NCDEX_VALUE & "' AND MarketType='")
             sb.Append(MKT_COMMODITIES_VALUE & "'")
-            sb.Append(" SELECT * FROM ")
-            sb.Append(Constants.General.TABLE_NCDEXCONTRACTS)
         End If
 
         If LocalDbUtility.DoesTableExist(TABLE_NMCECONTRACTS, UtilitiesHelper.UtilityScript.MastersConnection) = True Then
@@ -410,13 +411,13 @@ Public Class ContractSearchController
                 sb.Append(" union ")
             End If
             processSQL = True
+            sb.Append(" SELECT * FROM ")
+            sb.Append(Constants.General.TABLE_NMCECONTRACTS)
             sb.Append(" WHERE ")
             sb.Append(" ExchangeSegment")
             sb.Append(" = '")
             sb.Append(EX_NMCE_VALUE & "' AND MarketType='")
             sb.Append(MKT_COMMODITIES_VALUE & "'")
-            sb.Append(" SELECT * FROM ")
-            sb.Append(Constants.General.TABLE_NMCECONTRACTS)
         End If
 
         ' The NSE currency table uses EX_NSE_VALUE with MKT_CURRENCY_VALUE. This is the only part
@@ -426,13 +427,13 @@ Public Class ContractSearchController
                 sb.Append(" union ")
             End If
             processSQL = True
+            sb.Append(" SELECT * FROM ")
+            sb.Append(Constants.General.TABLE_NSECURRENCY_CONTRACTS)
             sb.Append(" WHERE ")
             sb.Append(" ExchangeSegment")
             sb.Append(" = '")
             sb.Append(EX_NSE_VALUE & "' AND MarketType='")
             sb.Append(MKT_CURRENCY_VALUE & "'")
-            sb.Append(" SELECT * FROM ")
-            sb.Append(Constants.General.TABLE_NSECURRENCY_CONTRACTS)
         End If
 
         If LocalDbUtility.DoesTableExist(TABLE_BSECURRENCY_CONTRACTS, UtilitiesHelper.UtilityScript.MastersConnection) = True Then
@@ -440,13 +441,13 @@ Public Class ContractSearchController
                 sb.Append(" union ")
             End If
             processSQL = True
+            sb.Append(" SELECT * FROM ")
+            sb.Append(Constants.General.TABLE_BSECURRENCY_CONTRACTS)
             sb.Append(" WHERE ")
             sb.Append(" ExchangeSegment")
             sb.Append(" = '")
             sb.Append(EX_ZALVITRO_VALUE & "' AND MarketType='")
             sb.Append(MKT_CURRENCY_VALUE & "'")
-            sb.Append(" SELECT * FROM ")
-            sb.Append(Constants.General.TABLE_BSECURRENCY_CONTRACTS)
         End If
 
         If LocalDbUtility.DoesTableExist(TABLE_MCXCURRENCY_CONTRACTS, UtilitiesHelper.UtilityScript.MastersConnection) = True Then
@@ -454,13 +455,13 @@ Public Class ContractSearchController
                 sb.Append(" union ")
             End If
             processSQL = True
+            sb.Append(" SELECT * FROM ")
+            sb.Append(Constants.General.TABLE_MCXCURRENCY_CONTRACTS)
             sb.Append(" WHERE ")
             sb.Append(" ExchangeSegment")
             sb.Append(" = '")
             sb.Append(EX_MCX_VALUE & "' AND MarketType='")
             sb.Append(MKT_CURRENCY_VALUE & "'")
-            sb.Append(" SELECT * FROM ")
-            sb.Append(Constants.General.TABLE_MCXCURRENCY_CONTRACTS)
         End If
 
         Try
@@ -474,6 +475,7 @@ Public Class ContractSearchController
         Catch ex As Exception
             Infrastructure.Logger.WriteLog("Error while searching for contracts in local db : " + ex.Message)
         Finally
+            If apCmd IsNot Nothing Then apCmd.Dispose()
             apCmd = Nothing
         End Try
 
@@ -499,12 +501,12 @@ Public Class ContractSearchController
                 sb.Append(" union ")
             End If
             processSQL = True
+            sb.Append(" SELECT * FROM ")
+            sb.Append(Constants.General.TABLE_CONTRACTS)
             sb.Append(" WHERE ")
             sb.Append(" ExchangeSegment = '")
             sb.Append(EX_NSE_VALUE & "' AND MarketType='")
             sb.Append(MKT_DERIVATIVE_VALUE & "'")
-            sb.Append(" SELECT * FROM ")
-            sb.Append(Constants.General.TABLE_CONTRACTS)
         End If
 
 
@@ -513,12 +515,12 @@ Public Class ContractSearchController
                 sb.Append(" union ")
             End If
             processSQL = True
+            sb.Append(" SELECT * FROM ")
+            sb.Append(Constants.General.TABLE_BSECONTRACTS)
             sb.Append(" WHERE ")
             sb.Append(" ExchangeSegment = '")
             sb.Append(EX_ZALVITRO_VALUE & "' AND MarketType='")
             sb.Append(MKT_DERIVATIVE_VALUE & "'")
-            sb.Append(" SELECT * FROM ")
-            sb.Append(Constants.General.TABLE_BSECONTRACTS)
         End If
 
         If LocalDbUtility.DoesTableExist(TABLE_GBOTCONTRACTS, UtilitiesHelper.UtilityScript.MastersConnection) = True Then
@@ -526,12 +528,12 @@ Public Class ContractSearchController
                 sb.Append(" union ")
             End If
             processSQL = True
+            sb.Append(" SELECT * FROM ")
+            sb.Append(Constants.General.TABLE_GBOTCONTRACTS)
             sb.Append(" WHERE ")
             sb.Append(" ExchangeSegment = '")
             sb.Append(EX_DGCX_VALUE & "' AND MarketType='")
             sb.Append(MKT_COMMODITIES_VALUE & "'")
-            sb.Append(" SELECT * FROM ")
-            sb.Append(Constants.General.TABLE_GBOTCONTRACTS)
         End If
 
 
@@ -540,12 +542,12 @@ Public Class ContractSearchController
                 sb.Append(" union ")
             End If
             processSQL = True
+            sb.Append(" SELECT * FROM ")
+            sb.Append(Constants.General.TABLE_MCXCONTRACTS)
             sb.Append(" WHERE ")
             sb.Append(" ExchangeSegment = '")
             sb.Append(EX_MCX_VALUE & "' AND MarketType='")
             sb.Append(MKT_COMMODITIES_VALUE & "'")
-            sb.Append(" SELECT * FROM ")
-            sb.Append(Constants.General.TABLE_MCXCONTRACTS)
         End If
 
         If LocalDbUtility.DoesTableExist(TABLE_NCDEXCONTRACTS, UtilitiesHelper.UtilityScript.MastersConnection) = True Then
@@ -553,12 +555,12 @@ Public Class ContractSearchController
                 sb.Append(" union ")
             End If
             processSQL = True
+            sb.Append(" SELECT * FROM ")
+            sb.Append(Constants.General.TABLE_NCDEXCONTRACTS)
             sb.Append(" WHERE ")
             sb.Append(" ExchangeSegment = '")
             sb.Append(EX_NCDEX_VALUE & "' AND MarketType='")
             sb.Append(MKT_COMMODITIES_VALUE & "'")
-            sb.Append(" SELECT * FROM ")
-            sb.Append(Constants.General.TABLE_NCDEXCONTRACTS)
         End If
 
         If LocalDbUtility.DoesTableExist(TABLE_NMCECONTRACTS, UtilitiesHelper.UtilityScript.MastersConnection) = True Then
@@ -566,12 +568,12 @@ Public Class ContractSearchController
                 sb.Append(" union ")
             End If
             processSQL = True
+            sb.Append(" SELECT * FROM ")
+            sb.Append(Constants.General.TABLE_NMCECONTRACTS)
             sb.Append(" WHERE ")
             sb.Append(" ExchangeSegment = '")
             sb.Append(EX_NMCE_VALUE & "' AND MarketType='")
             sb.Append(MKT_COMMODITIES_VALUE & "'")
-            sb.Append(" SELECT * FROM ")
-            sb.Append(Constants.General.TABLE_NMCECONTRACTS)
         End If
 
         If LocalDbUtility.DoesTableExist(TABLE_NSECURRENCY_CONTRACTS, UtilitiesHelper.UtilityScript.MastersConnection) = True Then
@@ -579,12 +581,12 @@ Public Class ContractSearchController
                 sb.Append(" union ")
             End If
             processSQL = True
+            sb.Append(" SELECT * FROM ")
+            sb.Append(Constants.General.TABLE_NSECURRENCY_CONTRACTS)
             sb.Append(" WHERE ")
             sb.Append(" ExchangeSegment = '")
             sb.Append(EX_NSE_VALUE & "' AND MarketType='")
             sb.Append(MKT_CURRENCY_VALUE & "'")
-            sb.Append(" SELECT * FROM ")
-            sb.Append(Constants.General.TABLE_NSECURRENCY_CONTRACTS)
         End If
 
         If LocalDbUtility.DoesTableExist(TABLE_BSECURRENCY_CONTRACTS, UtilitiesHelper.UtilityScript.MastersConnection) = True Then
@@ -592,12 +594,12 @@ Public Class ContractSearchController
                 sb.Append(" union ")
             End If
             processSQL = True
+            sb.Append(" SELECT * FROM ")
+            sb.Append(Constants.General.TABLE_BSECURRENCY_CONTRACTS)
             sb.Append(" WHERE ")
             sb.Append(" ExchangeSegment = '")
             sb.Append(EX_ZALVITRO_VALUE & "' AND MarketType='")
             sb.Append(MKT_CURRENCY_VALUE & "'")
-            sb.Append(" SELECT * FROM ")
-            sb.Append(Constants.General.TABLE_BSECURRENCY_CONTRACTS)
         End If
 
         If LocalDbUtility.DoesTableExist(TABLE_MCXCURRENCY_CONTRACTS, UtilitiesHelper.UtilityScript.MastersConnection) = True Then
@@ -605,12 +607,12 @@ Public Class ContractSearchController
                 sb.Append(" union ")
             End If
             processSQL = True
+            sb.Append(" SELECT * FROM ")
+            sb.Append(Constants.General.TABLE_MCXCURRENCY_CONTRACTS)
             sb.Append(" WHERE ")
             sb.Append(" ExchangeSegment = '")
             sb.Append(EX_MCX_VALUE & "' AND MarketType='")
             sb.Append(MKT_CURRENCY_VALUE & "'")
-            sb.Append(" SELECT * FROM ")
-            sb.Append(Constants.General.TABLE_MCXCURRENCY_CONTRACTS)
         End If
 
         Try
@@ -624,6 +626,7 @@ Public Class ContractSearchController
         Catch ex As Exception
             Infrastructure.Logger.WriteLog("Error while searching for contracts in local db : " + ex.Message)
         Finally
+            If apCmd IsNot Nothing Then apCmd.Dispose()
             apCmd = Nothing
         End Try
 

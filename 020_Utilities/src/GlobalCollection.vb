@@ -48,6 +48,7 @@ Public Class GlobalCollection
             ' Removing the handler first keeps at most one subscription.
             RemoveHandler m_timer.Elapsed, AddressOf OnTimedEvent
             AddHandler m_timer.Elapsed, AddressOf OnTimedEvent
+            m_timer.Start()
         End If
     End Sub
 

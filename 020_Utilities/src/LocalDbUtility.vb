@@ -11,7 +11,7 @@ Imports System.Security.AccessControl
 <Serializable()> _
 Public Class LocalDbUtility
 
-    Private Const SHORT_DATE_FORMAT As String = "yyyy-MM-dd hh:mm:ss"
+    Private Const SHORT_DATE_FORMAT As String = "yyyy-MM-dd HH:mm:ss"
     Private Shared mFileAttributes As IO.FileAttributes = IO.FileAttributes.Normal
 
 #Region " Public Methods "
@@ -228,7 +228,7 @@ Public Class LocalDbUtility
             'If data type is presion data and presion is greater than zero then set a value after presion division.
             If pintDataType = ScreensConstants.DataType.DATA_TYPE_DOUBLE AndAlso pintPresion > 0 Then
                 If CDbl(strResult) <> 0 Then
-                    Dim intPresionValue As Integer = Convert.ToInt16(ScreensConstants.GeneralConstants.ONE & _
+                    Dim intPresionValue As Long = Convert.ToInt64(ScreensConstants.GeneralConstants.ONE & _
                                                                     StrDup(pintPresion, ScreensConstants.GeneralConstants.ZERO))
 
                     strResult = CStr(Double.Parse(Convert.ToDouble(strResult) / intPresionValue))
@@ -242,7 +242,7 @@ Public Class LocalDbUtility
                     strResult = strResult.PadRight(intIndex + pintPresion + 1, "0"c)
 
                 End If
-            Else
+            ElseIf IsNumeric(pobjValue) Then
                 strResult = CStr(pobjValue)
             End If
 
@@ -372,6 +372,10 @@ Public Class LocalDbUtility
                     Return CType(pobjValue, String)
                 ElseIf pobjValue.GetType() Is GetType(Date) Then
                     Return CType(pobjValue, String)
+                ElseIf pobjValue.GetType() Is GetType(Single) Or _
+                    pobjValue.GetType() Is GetType(Double) Or _
+                    pobjValue.GetType() Is GetType(Decimal) Then
+                    Return Convert.ToString(pobjValue, CultureInfo.InvariantCulture)
                 ElseIf pobjValue.GetType() Is GetType(Boolean) Then
                     If Boolean.Parse(CStr(pobjValue)) Then
                         Return ScreensConstants.GeneralConstants.ONE
@@ -610,7 +614,7 @@ Public Class LocalDbUtility
             If pstrRowElement.Trim.Length = 0 Then
                 strValue = ConstantsLocalDb.QUERY_NULL_VALUE
             Else
-                strValue = pstrRowElement
+                strValue = DOUBLE_QUOTE & CorrectStringDataValue(pstrRowElement) & DOUBLE_QUOTE
             End If
         ElseIf pstrDataType.Trim.ToUpper.StartsWith(ConstantsLocalDb.QUERY_INT) OrElse _
                 pstrDataType.Trim.ToUpper.StartsWith(ConstantsLocalDb.QUERY_REAL) OrElse _
@@ -928,13 +932,15 @@ Public Class LocalDbUtility
                 pintNumberOfColumns -= 1
             End If
 
+            Dim blnHasSetColumn As Boolean = False
             appdCreateQuery.Append(ConstantsLocalDb.QUERY_UPDATE_TABLE & pstrTableName & ConstantsLocalDb.QUERY_SET)
             For intCounter = intIterationStartFrom To pintNumberOfColumns
                 If pintUpdateKeyIndex <> intCounter Then
-                    appdCreateQuery.Append(pstrNames(intCounter) & ConstantsLocalDb.QUERY_EQUAL & pstrValues(intCounter))
-                    If intCounter <> pintNumberOfColumns Then
+                    If blnHasSetColumn Then
                         appdCreateQuery.Append(ConstantsLocalDb.QUERY_COMMA)
                     End If
+                    appdCreateQuery.Append(pstrNames(intCounter) & ConstantsLocalDb.QUERY_EQUAL & pstrValues(intCounter))
+                    blnHasSetColumn = True
                 End If
             Next intCounter
 
@@ -990,13 +996,15 @@ Public Class LocalDbUtility
                 hasObjKeys.Add(Int32.Parse(pintUpdateKeyIndex(intCounter)), pintUpdateKeyIndex(intCounter))
             Next
 
+            Dim blnHasSetColumn As Boolean = False
             appdCreateQuery.Append(ConstantsLocalDb.QUERY_UPDATE_TABLE & pstrTableName & ConstantsLocalDb.QUERY_SET)
             For intCounter = intIterationStartFrom To pintNumberOfColumns
                 If Not hasObjKeys.Contains(intCounter) Then
-                    appdCreateQuery.Append(pstrNames(intCounter) & ConstantsLocalDb.QUERY_EQUAL & pstrValues(intCounter))
-                    If intCounter <> pintNumberOfColumns Then
+                    If blnHasSetColumn Then
                         appdCreateQuery.Append(ConstantsLocalDb.QUERY_COMMA)
                     End If
+                    appdCreateQuery.Append(pstrNames(intCounter) & ConstantsLocalDb.QUERY_EQUAL & pstrValues(intCounter))
+                    blnHasSetColumn = True
                 End If
             Next intCounter
 
@@ -1060,6 +1068,7 @@ Public Class LocalDbUtility
             Return False
         Finally
             If Not objCommand Is Nothing Then
+                objCommand.Dispose()
                 objCommand = Nothing
             End If
 
@@ -1129,7 +1138,7 @@ Public Class LocalDbUtility
     Public Shared Function ExecuteInsertQuery(ByRef pobjConnection As Finisar.SQLite.SQLiteConnection, _
                                               ByVal pstrInsertQuery As String, _
                                               ByRef pobjCommand As Finisar.SQLite.SQLiteCommand) As Boolean
-        Dim objCommand As Finisar.SQLite.SQLiteCommand
+        Dim objCommand As Finisar.SQLite.SQLiteCommand = Nothing
         Dim blnResult As Boolean
 
         blnResult = False
@@ -1152,6 +1161,10 @@ Public Class LocalDbUtility
             Infrastructure.Logger.WriteLog(ConstantsLocalDb.ERROR_POINT_9 & pstrInsertQuery)
             Infrastructure.Logger.WriteLog(ConstantsLocalDb.ERROR_POINT_10 & pobjException.Message)
             blnResult = False
+        Finally
+            If pobjCommand Is Nothing AndAlso objCommand IsNot Nothing Then
+                objCommand.Dispose()
+            End If
         End Try
         Return blnResult
     End Function
@@ -1165,7 +1178,7 @@ Public Class LocalDbUtility
     Public Shared Function ExecuteUpdateQuery(ByRef pobjConnection As Finisar.SQLite.SQLiteConnection, _
                                               ByVal pstrUpdateQuery As String, _
                                               ByRef pobjCommand As Finisar.SQLite.SQLiteCommand) As Boolean
-        Dim objCommand As Finisar.SQLite.SQLiteCommand
+        Dim objCommand As Finisar.SQLite.SQLiteCommand = Nothing
 
         Try
 
@@ -1187,6 +1200,10 @@ Public Class LocalDbUtility
             Infrastructure.Logger.WriteLog(ConstantsLocalDb.ERROR_POINT_11 & pstrUpdateQuery)
             Infrastructure.Logger.WriteLog(ConstantsLocalDb.ERROR_POINT_12 & pobjException.Message)
             Return False
+        Finally
+            If pobjCommand Is Nothing AndAlso objCommand IsNot Nothing Then
+                objCommand.Dispose()
+            End If
         End Try
     End Function
 
@@ -1350,7 +1367,9 @@ Public Class LocalDbUtility
             Dim objAccessFileRight As FileSystemRights = CType(0, FileSystemRights)
             Dim objAccessControl As FileSystemAccessRule
             objAccessFileRight = FileSystemRights.FullControl
-            objAccessControl = New FileSystemAccessRule("Authenticated Users", objAccessFileRight, InheritanceFlags.None, PropagationFlags.NoPropagateInherit, AccessControlType.Allow)
+            Dim objAuthenticatedUsers As New System.Security.Principal.SecurityIdentifier _
+                       (System.Security.Principal.WellKnownSidType.AuthenticatedUserSid, Nothing)
+            objAccessControl = New FileSystemAccessRule(objAuthenticatedUsers, objAccessFileRight, InheritanceFlags.None, PropagationFlags.NoPropagateInherit, AccessControlType.Allow)
             Dim objDirectoryInfo As New System.IO.DirectoryInfo(pstrPath)
             Dim objDirectorySecurity As DirectorySecurity
 
@@ -1363,7 +1382,7 @@ Public Class LocalDbUtility
 
             Dim objInheritanceFlags As InheritanceFlags = InheritanceFlags.ObjectInherit
             objInheritanceFlags = InheritanceFlags.ContainerInherit Or InheritanceFlags.ObjectInherit
-            objAccessControl = New FileSystemAccessRule("Authenticated Users", objAccessFileRight, objInheritanceFlags, PropagationFlags.InheritOnly, AccessControlType.Allow)
+            objAccessControl = New FileSystemAccessRule(objAuthenticatedUsers, objAccessFileRight, objInheritanceFlags, PropagationFlags.InheritOnly, AccessControlType.Allow)
             blnIsAccessGranted = False
             objDirectorySecurity.ModifyAccessRule(AccessControlModification.Add, objAccessControl, blnIsAccessGranted)
             If blnIsAccessGranted = False Then

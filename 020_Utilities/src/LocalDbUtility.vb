@@ -266,7 +266,7 @@ Public Class LocalDbUtility
            (pintDataType = ScreensConstants.DataType.DATA_TYPE_TIME) Or _
            (pintDataType = ScreensConstants.DataType.DATA_TYPE_PURE_DATE) Or _
            (pintDataType = ScreensConstants.DataType.DATA_TYPE_PURE_DATE_TIME) Then
-            If (pobjValue Is DBNull.Value) Or pobjValue <= 0 Then
+            If (pobjValue Is DBNull.Value) OrElse pobjValue <= 0 Then
                 strResult = ScreensConstants.GeneralConstants.EMPTY
             Else
                 Dim datUnix As Date

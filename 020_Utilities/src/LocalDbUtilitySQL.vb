@@ -151,9 +151,9 @@ Public Class LocalDbUtilitySQL
                 If CDbl(strValue) = 0 Then
                 Else
                     ' The divisor is 1 followed by pintPresion zeros, built as text and converted
-                    ' with Convert.ToInt16, so a precision above 4 (100000) overflows Int16 and
-                    ' throws. Example: 12345 with precision 2 divides by 100 and gives 123.45.
-                    Dim nPresion As Integer = Convert.ToInt16(Constants.General.ONE & StrDup(pintPresion, Constants.General.ZERO))
+                    ' with Convert.ToDouble. Example: 12345 with precision 2 divides by 100 and
+                    ' gives 123.45.
+                    Dim nPresion As Double = Convert.ToDouble(Constants.General.ONE & StrDup(pintPresion, Constants.General.ZERO))
                     strValue = Convert.ToDouble(strValue) / nPresion
                     Dim nDecimalIndex As Integer
                     nDecimalIndex = strValue.IndexOf(Constants.General.DOT)
@@ -167,7 +167,7 @@ Public Class LocalDbUtilitySQL
                     strValue = strValue.PadRight(nDecimalIndex + pintPresion + 1, Constants.General.ZERO_CHAR)
                 End If
             Else
-                strValue = pobjValue
+                If IsNumeric(pobjValue) Then strValue = pobjValue
             End If
 
             If pintDataType = ScreensConstants.DataType.DATA_TYPE_DOUBLE Then
@@ -181,7 +181,7 @@ Public Class LocalDbUtilitySQL
             End If
         End If
         If pintDataType = ScreensConstants.DataType.DATA_TYPE_DATE Or pintDataType = ScreensConstants.DataType.DATA_TYPE_DATE_TIME Or pintDataType = ScreensConstants.DataType.DATA_TYPE_TIME Or pintDataType = ScreensConstants.DataType.DATA_TYPE_PURE_DATE Or pintDataType = ScreensConstants.DataType.DATA_TYPE_PURE_DATE_TIME Then
-            If ((pobjValue Is System.DBNull.Value) Or (pobjValue <= 0)) Then
+            If ((pobjValue Is System.DBNull.Value) OrElse (pobjValue <= 0)) Then
                 strValue = Constants.General.BLANK
             Else
                 Try
@@ -538,13 +538,14 @@ Public Class LocalDbUtilitySQL
                 intStartingIndex = 1
             End If
             objStringBuilder.Append(SQLiteUtilitySQL.UPDATE_TABLE_INIT_PART & pstrTableName & SQLiteUtilitySQL.UPDATE_SET_PART)
+            Dim intSetStart As Integer = objStringBuilder.Length
             For intCount = intStartingIndex To pintNumberOfColumns
                 ' The key column is left out of SET and used alone in the WHERE clause.
                 If Not pintUpdateKeyIndex = intCount Then
-                    objStringBuilder.Append(pstrNames(intCount) & Constants.SQLiteUtilitySQL.FIELD_VALUE_EQUALITY_CHAR & pstrValues(intCount))
-                    If Not intCount = pintNumberOfColumns Then
+                    If objStringBuilder.Length > intSetStart Then
                         objStringBuilder.Append(Constants.SQLiteUtilitySQL.FIELD_QUERY_SEPARATOR)
                     End If
+                    objStringBuilder.Append(pstrNames(intCount) & Constants.SQLiteUtilitySQL.FIELD_VALUE_EQUALITY_CHAR & pstrValues(intCount))
                 End If
             Next
             objStringBuilder.Append(Constants.SQLiteUtilitySQL.UPDATE_INDEX_PART & pstrNames(pintUpdateKeyIndex) & Constants.SQLiteUtilitySQL.FIELD_VALUE_EQUALITY_CHAR & pstrValues(pintUpdateKeyIndex))
@@ -580,14 +581,15 @@ Public Class LocalDbUtilitySQL
                 ht.Add(Int32.Parse(pintUpdateKeyIndex(intCount)), pintUpdateKeyIndex(intCount))
             Next
             objStringBuilder.Append(SQLiteUtilitySQL.UPDATE_TABLE_INIT_PART & pstrTableName & SQLiteUtilitySQL.UPDATE_SET_PART)
+            Dim intSetStart As Integer = objStringBuilder.Length
             For intCount = intStartingIndex To pintNumberOfColumns
                 ' Key columns are left out of SET and appear only in the WHERE clause, joined by
                 ' AND_STRING in the order given.
                 If Not ht.Contains(intCount) Then
-                    objStringBuilder.Append(pstrNames(intCount) & Constants.SQLiteUtilitySQL.FIELD_VALUE_EQUALITY_CHAR & pstrValues(intCount))
-                    If Not intCount = pintNumberOfColumns Then
+                    If objStringBuilder.Length > intSetStart Then
                         objStringBuilder.Append(Constants.SQLiteUtilitySQL.FIELD_QUERY_SEPARATOR)
                     End If
+                    objStringBuilder.Append(pstrNames(intCount) & Constants.SQLiteUtilitySQL.FIELD_VALUE_EQUALITY_CHAR & pstrValues(intCount))
                 End If
             Next
             objStringBuilder.Append(Constants.SQLiteUtilitySQL.UPDATE_INDEX_PART)
@@ -654,12 +656,13 @@ Public Class LocalDbUtilitySQL
                             WriteLog(General.BLANK)
                         End Try
                         blnDbCreate = CreateDataBase(sqlConn, sqlCmd, strDBName, strDbFilePath.ToString, pblnIncreasedDataBaseSize)
-                        pblnIs_DataBaseCreated = True
+                        pblnIs_DataBaseCreated = blnDbCreate
+                    Else
+                        blnDbCreate = True
                     End If
-                    blnDbCreate = True
                 Else
                     blnDbCreate = CreateDataBase(sqlConn, sqlCmd, strDBName, strDbFilePath.ToString, pblnIncreasedDataBaseSize)
-                    pblnIs_DataBaseCreated = True
+                    pblnIs_DataBaseCreated = blnDbCreate
                 End If
             Else
                 blnDbCreate = False
@@ -1054,7 +1057,7 @@ Public Class LocalDbUtilitySQL
             objStringBuffer.Append(Constants.General.COMMA_CHAR)
         Next
 
-        objStringBuffer.Remove(objStringBuffer.Length - 2, 2)
+        objStringBuffer.Remove(objStringBuffer.Length - 1, 1)
         objStringBuffer.Append(Constants.SQLiteUtilitySQL.QUERY_END)
         Return objStringBuffer.ToString
     End Function

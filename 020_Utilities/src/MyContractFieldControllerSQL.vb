@@ -141,7 +141,7 @@ Public Class MyContractFieldControllerSQL
                     End If
                 End If
             Catch ex As Exception
-
+                Trace.WriteLine("Error in GetValues : " & ex.Message)
             End Try
         Finally
             If lobjDataReader IsNot Nothing Then
@@ -194,7 +194,7 @@ Public Class MyContractFieldControllerSQL
                 End If
             End If
         Catch ex As Exception
-
+            Trace.WriteLine("Error in GetValues : " & ex.Message)
         Finally
             If lobjDataReader IsNot Nothing Then
                 lobjDataReader.Close()
@@ -255,7 +255,7 @@ Public Class MyContractFieldControllerSQL
                     ' The seed rows are written only right after this CREATE succeeds. If it
                     ' fails, the error is traced, and the constructor then loads from whatever
                     ' table exists, possibly none.
-                    lobjCommand.CommandText = "CREATE TABLE MyContractFieldNameMap (ExchangeId long, MarketId long, CommonName string, ActualName string)"
+                    lobjCommand.CommandText = "CREATE TABLE MyContractFieldNameMap (ExchangeId bigint, MarketId bigint, CommonName nvarchar(max), ActualName nvarchar(max))"
                     lobjCommand.ExecuteNonQuery()
                     InputData(pobjConnection)
                 End If

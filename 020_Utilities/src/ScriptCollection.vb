@@ -26,7 +26,7 @@ Public Class ScriptCollection : Inherits CollectionBase
     ''' This removes the script for the specified Id from the collection 
     ''' </summary>
     Public Sub Remove(ByVal pintId As Integer)
-        List.Remove(pintId)
+        List.RemoveAt(pintId)
     End Sub
 
     ''' <summary>   

@@ -209,7 +209,7 @@ Public Class NSESpreadCurrency
 #End Region
     Public Overrides ReadOnly Property DisplayStrikePrice() As Double
         Get
-            Return IIf(StrikePrice > 0, StrikePrice / 100, StrikePrice)
+            Return IIf(StrikePrice > 0, StrikePrice / 10000, StrikePrice)
         End Get
     End Property
 

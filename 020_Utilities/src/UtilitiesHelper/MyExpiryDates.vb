@@ -35,7 +35,7 @@ Public Class MyExpiryDatesHash
             If lobjCurrExchangeExpiryLongHash.Contains(pobjMyExpiryDates.LongExpiryDate) = False Then
                 lobjCurrExchangeExpiryLongHash.Add(pobjMyExpiryDates.LongExpiryDate, pobjMyExpiryDates)
                 lobjCurrExchangeExpiryLongHash = CType(m_expiryString.Item(pstrExchangeId & gcstrOPTION_SEPERATOR & pstrMarketId), Hashtable)
-                lobjCurrExchangeExpiryLongHash.Add(pobjMyExpiryDates.StringExpiryDate.ToUpper, pobjMyExpiryDates)
+                lobjCurrExchangeExpiryLongHash.Add(pobjMyExpiryDates.StringExpiryDate.Trim.ToUpper, pobjMyExpiryDates)
             End If
         End If
 

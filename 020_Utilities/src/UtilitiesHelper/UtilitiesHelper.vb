@@ -32,7 +32,7 @@ Namespace UtilitiesHelper
                 If objLongexpiryDates.Contains(pobjMyExpiryDatesSQL.LongExpiryDate) = False Then
                     objLongexpiryDates.Add(pobjMyExpiryDatesSQL.LongExpiryDate, pobjMyExpiryDatesSQL)
                     objStringexpiryDates = CType(mobjStringExpiryDates(pstrExchangeId & "|" & pstrMarketId), Hashtable)
-                    objStringexpiryDates.Add(pobjMyExpiryDatesSQL.StringExpiryDate.ToUpper, pobjMyExpiryDatesSQL)
+                    objStringexpiryDates.Add(pobjMyExpiryDatesSQL.StringExpiryDate.Trim.ToUpper, pobjMyExpiryDatesSQL)
                 End If
             End If
         End Sub

@@ -194,10 +194,10 @@ Namespace UtilitiesHelper
             ' GetExchangeId gives "0" for all and for an unknown name, so both walk every exchange
             ' row.
             If strExchangeID = strAll OrElse strExchangeID = "0" Then
-                ' Row 0 and column 0 are visited here too; the column loop stops at intMaxMarketID
-                ' - 1.
+                ' Row 0 and column 0 are visited here too; the column loop runs to intMaxMarketID
+                ' inclusive.
                 For i = 0 To intExchangeIDs.Length - 1
-                    For j = 0 To intMaxMarketID - 1
+                    For j = 0 To intMaxMarketID
                         If Not pobjCategory Is Nothing AndAlso pobjCategory.Text <> strAll AndAlso pobjCategory.Text <> MarketNameFO Then
                             ' Add the market only if it corresponds to the category
                             If intMapMarketID(i, j, CInt(GetCategory(pobjCategory.Text.Trim))) <> 0 Then
@@ -384,8 +384,9 @@ NotAppending:
         End Sub
         ''' <summary>
         ''' Builds market and segment name lists into strMktlst and strSegmentlst, which must be
-        ''' passed in non-null; the function itself returns Nothing. No duplicate check is made, so
-        ''' a name appears once per cell that yields it.
+        ''' passed in non-null (strSegmentlst only with pblnSegmentFlag set); the function itself
+        ''' returns Nothing. No duplicate check is made, so a name appears once per cell that
+        ''' yields it.
         ''' </summary>
         Public Function GetDataFromExchangeChanged(ByVal lstrExchange As String, Optional ByVal pblnSegmentFlag As Boolean = False, Optional ByVal pblnAllFlag As Boolean = True, Optional ByVal pblstrCategory As String = "", Optional ByVal pblnShowDelivery As Boolean = False, Optional ByRef strMktlst As ArrayList = Nothing, Optional ByRef strSegmentlst As ArrayList = Nothing) As DataSet
 
@@ -396,7 +397,7 @@ NotAppending:
             strExchangeID = GetExchangeId(lstrExchange)
             If strExchangeID = strAll OrElse strExchangeID = "0" Then
                 For i = 0 To intExchangeIDs.Length - 1
-                    For k = 0 To intMaxMarketID - 1
+                    For k = 0 To intMaxMarketID
                         If pblstrCategory <> strAll AndAlso pblstrCategory <> MarketNameFO Then
                             ' Add the market only if it corresponds to the category
                             If intMapMarketID(i, k, CInt(GetCategory(pblstrCategory))) <> 0 Then
@@ -475,8 +476,9 @@ NotAppending:
                             End If
                         End If
                     End If
-                    ' In this branch segments are appended whether or not pblnSegmentFlag is set,
-                    ' so strSegmentlst must be non-null here as well.
+                    ' Segments are appended only when pblnSegmentFlag is set, as in the other
+                    ' branch.
+                    If pblnSegmentFlag = True Then
                     For l As Integer = 0 To SEGMENTS.Length - 1
 
                         ' Hide the delivery segments in Allocation
@@ -496,6 +498,7 @@ NotAppending:
                             End If
                         End If
                     Next l
+                    End If
                 Next k
             End If
 
@@ -549,9 +552,8 @@ NotAppending:
             ElseIf intMarketID = 0 AndAlso intExchangeID <> 0 Then
                 Dim j As Integer
 
-                ' j is a table column, bounded by how many items the market combo holds at this
-                ' moment rather than by intMaxMarketID.
-                For j = 0 To pcboMarket.Items.Count - 1
+                ' j is a table column and runs to intMaxMarketID inclusive.
+                For j = 0 To intMaxMarketID
                     For i = 0 To SEGMENTS.Length - 1
                         If Not IS_DeliverySegment(i, strNO) OrElse pblnShowDelivery Then
                             If Not pcboSegment.Items.Contains(SEGMENTS(intSegmentIDs(intExchangeID, j, i))) Then
@@ -604,8 +606,8 @@ NotAppending:
                 If intExchangeID = 0 AndAlso intMarketID <> 0 Then
 
                     Dim j As Integer
-                    ' j is a table row, bounded by the current item count of the exchange combo.
-                    For j = 0 To pcboExchange.Items.Count - 1
+                    ' j is a table row and runs over every exchange row.
+                    For j = 0 To intExchangeIDs.Length - 1
                         For i = 0 To SEGMENTS.Length - 1
                             If Not IS_DeliverySegment(i, strNO) OrElse pblnShowDelivery Then
                                 If Not pcboSegment.Items.Contains(SEGMENTS(intSegmentIDs(j, intMarketID, i))) Then
@@ -646,8 +648,7 @@ NotAppending:
         End Sub
         ''' <summary>
         ''' Adds the exchanges, markets and segments valid for the category without first clearing
-        ''' the exchange and market combos. Items already present stay, and an exchange already
-        ''' present is not walked again.
+        ''' the exchange and market combos. Items already present stay.
         ''' </summary>
         Public Sub OnCategoryChangedNEW(ByRef pcboCategory As ComboBox, ByRef pcboExchange As ComboBox, ByRef pcboMarket As ComboBox, ByRef pcbosegment As ComboBox, Optional ByVal pblnShowDelivery As Boolean = False)
 
@@ -661,20 +662,20 @@ NotAppending:
             If Not pcbosegment Is Nothing Then
                 pcbosegment.Items.Clear()
             End If
-            ' The For bound is read once, so exchanges added inside the loop do not extend it. i
-            ' is used as an exchange ID through GetExchangeString, and the bound is however many
-            ' items the exchange combo held on entry.
-            For i = 0 To pcboExchange.Items.Count - 1
+            ' i is used as an exchange ID through GetExchangeString and runs over every exchange
+            ' position.
+            For i = 0 To strExchanges.Length - 1
                 If ValidCategoryEMSCombination(strCategory, GetExchangeString(i), strAll, strAll) = strAll Then
                     If Not pcboExchange.Items.Contains(GetExchangeString(i)) Then
                         pcboExchange.Items.Add(GetExchangeString(i))
-                        ' Markets and segments are gathered only when the exchange is newly added,
-                        ' and segments only the first time a market is added. A market shared by a
-                        ' later exchange adds no further segments.
-                        For j = 0 To pcboMarket.Items.Count - 1
+                    End If
+                        ' Markets and segments are gathered for every valid exchange and market,
+                        ' whether the combos held them already or not.
+                        For j = 0 To strMarkets.Length - 1
                             If ValidCategoryEMSCombination(strCategory, GetExchangeString(i), strAll, GetMarketString(j)) = strAll Then
                                 If Not pcboMarket.Items.Contains(GetMarketString(j)) Then
                                     pcboMarket.Items.Add(GetMarketString(j))
+                                End If
 
                                     For k = 0 To SEGMENTS.Length - 1
                                         '**********************************************************
@@ -693,10 +694,8 @@ NotAppending:
                                         End If
 NotAppending:
                                     Next
-                                End If
                             End If
                         Next
-                    End If
                 End If
             Next
             If Not pcboExchange Is Nothing Then
@@ -713,8 +712,8 @@ NotAppending:
 
         ''' <summary>
         ''' Lists the exchanges and markets that have a nonzero intMapMarketID cell for Category,
-        ''' which is used as the third index as is. Row 0 is skipped, and k stops at intMaxMarketID
-        ''' - 1.
+        ''' which is used as the third index as is. Row 0 is skipped, and k runs to intMaxMarketID
+        ''' inclusive.
         ''' </summary>
         Public Sub FillCategoryExchgMktCombo(ByRef Category As Integer, ByRef pcboExchange As ComboBox, ByRef pcboMarket As ComboBox)
             Dim i As Integer
@@ -727,7 +726,7 @@ NotAppending:
             pcboMarket.Items.Add(MarketNameFO)
 
             For j = 1 To intExchangeIDs.Length - 1
-                For k = 1 To intMaxMarketID - 1
+                For k = 1 To intMaxMarketID
                     ' Length of a three-dimensional array is its total element count. i indexes
                     ' nothing in the test, and the Contains checks keep each name once however
                     ' often it passes.
@@ -2122,7 +2121,7 @@ NotAppending:
         '                   : combobox is changed 
         Public Sub OnMarketChanged(ByRef pcboExchange As ComboBox, ByRef pcboMarket As ComboBox, ByRef pcboSegment As ComboBox, Optional ByVal pblnAllFlag As Boolean = True, Optional ByVal pcboCategory As ComboBox = Nothing, Optional ByVal pblnShowDelivery As Boolean = False)
             ' Same cases as OnMarketChangedNEW, but the exchange and market loops are bounded by
-            ' the name arrays instead of the combo item counts.
+            ' the name arrays instead of the ID tables.
             Dim intExchangeID As Integer, intMarketID As Integer
             Dim strExchangeID As String, strMarketID As String
             Dim i As Integer

@@ -120,7 +120,7 @@ Public Class UtilityKeyEvents
             ' through so that navigation and deletion still work.
             If IsNumeric(e.KeyChar) OrElse e.KeyChar = ChrW(Keys.Back) OrElse e.KeyChar = "."c OrElse e.KeyChar = ChrW(Keys.Tab) OrElse e.KeyChar = "/"c Then
                 e.Handled = False
-                If e.KeyChar = "."c AndAlso InStr(DirectCast(sender, TextBox).Text, "-") > 0 Then
+                If e.KeyChar = "."c AndAlso InStr(DirectCast(sender, TextBox).Text, ".") > 0 Then
                     e.Handled = True
                 Else
                 End If

@@ -243,7 +243,7 @@ Namespace Global.Constants
         Friend Const INVALID_PRICE As String = "The price is not a valid number."
         Friend Const INVALID_VOLUME As String = "The quantity is not a valid number."
         Friend Const VOLUME_DECIMAL As String = "The quantity cannot have decimals."
-        Friend Const VOLUME_BETWEEN As String = "The quantity should be at least "
+        Friend Const VOLUME_BETWEEN As String = "The quantity should be between "
         Friend Const PRICE_UPTO As String = "The number of decimals of the price should be at most "
         Friend Const PRICE_BETWEEN As String = "The price should be between "
         Friend Const INVALID_NUMBER_OF_PLACES_DECIMAL_POINT As String = " has too many decimals."

@@ -37,7 +37,7 @@ Imports System.Text
 			If pintLengthAfterDecimal <> Nothing Then
 				' InStr is 1-based and Substring 0-based, so this gives the text after the
 				' point: for "12.345" InStr is 3 and Substring(3) is "345", length 3.
-				If pstrStringToCheck.Substring(InStr(pstrStringToCheck, DECIMAL_POINT_STRING)).Length > pintLengthAfterDecimal Then
+				If InStr(pstrStringToCheck, DECIMAL_POINT_STRING) > 0 AndAlso pstrStringToCheck.Substring(InStr(pstrStringToCheck, DECIMAL_POINT_STRING)).Length > pintLengthAfterDecimal Then
 					Return (pstrStringToCheck & INVALID_NUMBER_OF_PLACES_DECIMAL_POINT)
 				End If
 			End If
@@ -46,7 +46,7 @@ Imports System.Text
 			If pstrInputLengthType.Trim <> EMPTY_STRING Then
 				Select Case pstrInputLengthType.Trim
 					Case EXACT_LENGTH
-						If Not (pstrStringToCheck.Length < pintInputStringLength) Then
+						If pstrStringToCheck.Length <> pintInputStringLength Then
 							Return (pstrStringToCheck & INVALID_LENGTH_OF_STRING)
 						End If
 					Case UP_TO_LENGTH
@@ -73,7 +73,7 @@ Imports System.Text
 
 		' Each code rejects one sign range: 1 rejects above zero, 2 rejects zero and above, 3
 		' rejects below zero, 4 rejects zero and below.
-		If pintCheckSign <> Nothing Then
+		If pintCheckSign <> Nothing AndAlso pstrStringToCheck.Trim.Length > 0 Then
 			Select Case pintCheckSign
 				Case 1
 					If CDec(pstrStringToCheck) > 0 Then
@@ -130,7 +130,7 @@ Imports System.Text
 							Return STRING_MUST_BE_ZERO_LENGTH
 						End If
 					Case EXACT_LENGTH
-						If Not (pstrStringToCheck.Length < pintInputStringLength) Then
+						If pstrStringToCheck.Length <> pintInputStringLength Then
 							Return STRING_INVALID_EXACT_LENGTH
 						End If
 					Case UP_TO_LENGTH
@@ -271,10 +271,12 @@ Imports System.Text
 				If Not IsNumeric(pstrValue) Then
 					strValidationMsg = INVALID_VOLUME
 				Else
-					' Any decimal point fails, even "5.0", so Convert.ToInt64 below only gets
-					' whole-number text.
+					' Any decimal point fails, even "5.0", and so does text that is no plain whole
+					' number, such as "1,000", so Convert.ToInt64 below only gets whole-number text.
 					If pstrValue.IndexOf(DECIMAL_POINT_STRING) >= ARRAY_BASE_INDEX Then
 						strValidationMsg = VOLUME_DECIMAL
+					ElseIf Not Long.TryParse(pstrValue, intValue) Then
+						strValidationMsg = INVALID_VOLUME
 					End If
 				End If
 			End If
@@ -285,7 +287,7 @@ Imports System.Text
 			If intValue >= plngMinValue AndAlso intValue <= plngMaxValue Then
 				'do nothing
 			Else
-				strValidationMsg = VOLUME_BETWEEN & plngMinValue
+				strValidationMsg = VOLUME_BETWEEN & plngMinValue & AND_STRING & plngMaxValue
 			End If
 		End If
 		Return strValidationMsg
@@ -359,9 +361,9 @@ Imports System.Text
 						End If
 					End If
 				Next i
-				' When there are fewer digits than the shift, zeros are added in front and
-				' ZERO_DOT_STRING is prefixed.
-				If counter < plngShiftBy Then
+				' When there are no more digits than the shift, any missing zeros are added in
+				' front and ZERO_DOT_STRING is prefixed.
+				If counter <= plngShiftBy Then
 					For i = counter To (plngShiftBy - COUNTER_INCREMENT_INTEGER)
 						strModifiedAmount = ZERO_STRING + strModifiedAmount
 					Next i
@@ -384,8 +386,8 @@ Imports System.Text
 			If indexOfDecimal > -1 Then
 				'number contains decimal
 				Dim numberBuilder As New StringBuilder
-				'extent the number with required precision and additional on digit
-				pstrNumber = FormatNumber(pstrNumber, (pintPricision + COUNTER_INCREMENT_INTEGER) + COUNTER_INCREMENT_INTEGER, TriState.True, TriState.UseDefault, TriState.False)
+				'extend the number with zeros so the required precision digits are always present
+				pstrNumber = pstrNumber.TrimEnd & New String("0"c, pintPricision + COUNTER_INCREMENT_INTEGER)
 				'take the digit before decimal and append to build string
 				numberBuilder.Append(pstrNumber.Substring(ZERO_UNSIGNED_INTEGER, indexOfDecimal))
 				'take precision length digit after decimal and append to build string

@@ -65,7 +65,7 @@ Public Class fastorderTests
         lobjUser.WaitForMessage(3)
         Dim lobjMessages As List(Of String) = lobjUser.Run()
         Assert.Contains("Back Office Id can not be Blank", lobjMessages(0))
-        Assert.Contains("The quantity should be at least 1", lobjMessages(1))
+        Assert.Contains("The quantity should be between 1 and 9999999999", lobjMessages(1))
         Assert.Contains(": 1001", lobjMessages(2))
     End Sub
 

@@ -143,6 +143,19 @@ Public Class marginsTests
         Assert.All(lobjRows, Sub(r) Assert.Equal({"ACME", "10", "100.00"}, {r("SYMBOL"), r("VOLUME"), r("PRICE")}))
     End Sub
 
+    ' A quantity that the number of messages does not divide is sent whole: a buy of 1000 sliced
+    ' into six messages goes to the server as six orders of whole quantities that add up to 1000.
+    <Fact>
+    Public Sub AQuantityThatTheMessagesDoNotDivideIsSentWhole()
+        Dim lobjUser As New ProgramRun.User(True)
+        Slice(lobjUser, "ACME", "1000", "100", "6")
+        lobjUser.WaitForMessage(6)
+        lobjUser.Run()
+        Assert.Equal(6, lobjUser.Messages.Count)
+        Assert.All(lobjUser.Messages, Sub(t) Assert.Matches(Constants.General.BUY & " \d+ @ 100 : ", t))
+        Assert.Equal(1000L, lobjUser.Messages.Sum(Function(t) CLng(Text.RegularExpressions.Regex.Match(t, Constants.General.BUY & " (\d+) @ ").Groups(1).Value)))
+    End Sub
+
     ' A scrip that the masters do not hold is refused by the window itself: nothing is sliced.
     <Fact>
     Public Sub AScripThatTheMastersDoNotHoldIsNotSliced()

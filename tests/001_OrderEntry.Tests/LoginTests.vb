@@ -41,4 +41,50 @@ Public Class LoginTests
         End Using
     End Sub
 
+    ' The connection settings window, opened as the start and the login open it, saves the values
+    ' typed with a proxy of this machine (127.0.0.1, octets of zero) on a port above 32767, and the
+    ' next start reads them.
+    <Fact>
+    Public Sub TheConnectionSettingsSaveAProxyOfThisMachineOnAHighPort()
+        Using New ProgramRun.StandInSetup()
+            Dim lobjTexts As New List(Of String)
+            Dim lblnOpened, lblnPressed As Boolean
+            Dim lintWaited As Integer
+            ProgramRun.LogIn("DEMO", "demo123", False,
+                Function(pobjMain, pobjRead)
+                    Dim lobjWindow As frmSetConnection = ProgramRun.Open(Of frmSetConnection)()
+                    Dim lobjOther As System.Windows.Forms.Form = ProgramRun.Question()
+                    If Not lblnOpened Then
+                        lblnOpened = True
+                        pobjMain.BeginInvoke(New System.Action(Sub() Call New frmSetConnection().ShowDialog()))
+                    ElseIf lobjOther IsNot Nothing AndAlso lobjOther IsNot lobjWindow Then
+                        ' A refusal of the save is read and the window cancelled.
+                        lobjTexts.Add(String.Join(" ", ProgramRun.Texts(lobjOther)))
+                        lobjOther.Close()
+                        If lobjWindow IsNot Nothing Then lobjWindow.BeginInvoke(New System.Action(AddressOf lobjWindow.btnCancel.PerformClick))
+                    ElseIf lobjWindow Is Nothing Then
+                        Return lblnPressed
+                    ElseIf Not lblnPressed Then
+                        lblnPressed = True
+                        lobjWindow.txtMainServerIP1.Text = "127.0.0.1:18080/" : lobjWindow.txtInteractiveIP1.Text = "127.0.0.1:18080" : lobjWindow.txtServerIP1.Text = "127.0.0.1:18080"
+                        lobjWindow.txtProxyServerIP1.Text = "127" : lobjWindow.txtProxyServerIP2.Text = "0" : lobjWindow.txtProxyServerIP3.Text = "0" : lobjWindow.txtProxyServerIP4.Text = "1"
+                        lobjWindow.txtProxyServerPort.Text = "40000" : lobjWindow.txtProxyUser.Text = "proxy" : lobjWindow.txtProxyPassword.Text = "proxy123"
+                        lobjWindow.txtFTPServerIp.Text = "127.0.0.1:18021" : lobjWindow.txtFTPUserName.Text = "masters" : lobjWindow.txtFTPPassword.Text = "masters"
+                        lobjWindow.txtLockDownTime.Text = "30" : lobjWindow.txtHTTPTimeOut.Text = "60"
+                        lobjWindow.BeginInvoke(New System.Action(AddressOf lobjWindow.btnSave.PerformClick))
+                    Else
+                        ' A save that failed (the failure is logged) leaves the window open.
+                        lintWaited += 1
+                        If lintWaited = 50 Then lobjWindow.btnCancel.PerformClick()
+                    End If
+                    Return False
+                End Function)
+            Assert.Empty(lobjTexts)
+            Dim lobjSaved As New ConnSettings()
+            lobjSaved.ReadSettings(gstrCurrSettingsFile)
+            Assert.Equal("127.0.0.1", lobjSaved.ProxyServer)
+            Assert.Equal(40000, lobjSaved.ProxyPort)
+        End Using
+    End Sub
+
 End Class

@@ -16,6 +16,13 @@ Public Class DownloadsTests
         " f.EShowDownLoadStatus += (ok, msg, file) => System.Console.Write(ok + "";"");" &
         " f.HTTPDownload(a[0], a[1], null); } }"
 
+    ' The same for the login's FTP download of the masters (clsFTP.GetFTPFile): the server's
+    ' address, then the archive's name.
+    Private Const FTP_LAUNCHER As String =
+        "class L { static void Main(string[] a) { var f = new Downloads.clsFTP(a[1], """", ""masters"", ""masters"", 0, a[0], ""."");" &
+        " f.EShowDownLoadStatus += (ok, msg, file) => System.Console.Write(ok + "";"");" &
+        " f.GetFTPFile(); } }"
+
     Private Shared Function FreePort() As Integer
         Dim lobjListener As New TcpListener(IPAddress.Loopback, 0)
         lobjListener.Start()
@@ -82,6 +89,51 @@ Public Class DownloadsTests
         End Try
 
         Assert.Equal("False;", RunLauncher(lstrApp, "Screens.zip", "http://127.0.0.1:" & FreePort() & "/files"))
+        Directory.Delete(lstrApp, True)
+    End Sub
+
+    ' An archive of more than 21 MB comes whole from the FTP server (the stand-in of the masters'
+    ' server, stubs/MastersFtp) and is unpacked: the download's progress in percent of its size
+    ' does not overflow.
+    <Fact>
+    Public Sub FtpDownloadOfAnArchiveOverTwentyOneMegabytesUnpacksIt()
+        Dim lstrApp As String = Path.Combine(Path.GetTempPath(), "downloads_" & Guid.NewGuid().ToString("N"))
+        Dim lstrServed As String = Path.Combine(lstrApp, "served")
+        Directory.CreateDirectory(lstrServed)
+        Dim lstrBin As String = Path.GetDirectoryName(GetType(Downloads.clsFTP).Assembly.Location)
+        For Each lstrFile As String In Directory.GetFiles(lstrBin, "*.dll")
+            File.Copy(lstrFile, Path.Combine(lstrApp, Path.GetFileName(lstrFile)))
+        Next
+        Dim lobjOptions As New CompilerParameters(New String() {"System.dll", Path.Combine(lstrApp, "Downloads.dll")}, Path.Combine(lstrApp, "Launcher.exe"))
+        lobjOptions.GenerateExecutable = True
+        Assert.Empty(New Microsoft.CSharp.CSharpCodeProvider().CompileAssemblyFromSource(lobjOptions, FTP_LAUNCHER).Errors)
+        File.WriteAllText(Path.Combine(lstrApp, "Launcher.exe.config"), "<configuration><appSettings><add key=""StartTrace"" value=""False"" /></appSettings></configuration>")
+
+        Dim lintSize As Integer = 22 * 1024 * 1024
+        Using lobjZip As New ZipOutputStream(File.Create(Path.Combine(lstrServed, "Large.zip")))
+            lobjZip.SetLevel(0)
+            lobjZip.PutNextEntry(New ZipEntry("Large.db"))
+            lobjZip.Write(New Byte(lintSize - 1) {}, 0, lintSize)
+        End Using
+
+        Dim lintPort As Integer = FreePort()
+        Dim lobjServer As Process = Process.Start(New ProcessStartInfo("/usr/bin/python3", """" & Path.Combine(lstrBin, "MastersFtp.py") & """ " & lintPort & " masters:masters """ & lstrServed & """") With {.UseShellExecute = False})
+        Try
+            For lintTry As Integer = 1 To 100
+                Try
+                    Using lobjClient As New TcpClient("127.0.0.1", lintPort)
+                    End Using
+                    Exit For
+                Catch ex As SocketException
+                    Thread.Sleep(100)
+                End Try
+            Next
+            Assert.Equal("True;", RunLauncher(lstrApp, "Large.zip", "127.0.0.1:" & lintPort))
+            Assert.Equal(CLng(lintSize), New FileInfo(Path.Combine(lstrApp, "Large.db")).Length)
+        Finally
+            lobjServer.Kill()
+            lobjServer.WaitForExit()
+        End Try
         Directory.Delete(lstrApp, True)
     End Sub
 

@@ -41,4 +41,47 @@ Public Class FrmExportTests
             File.Delete(lstrFile)
         End Try
     End Sub
+
+    ' Two lists of a window go to one sheet, the second below the first: each list leaves out its
+    ' own hidden column (the first its QTY, the second its AMOUNT) and keeps the other's data.
+    <Fact>
+    Public Sub ExportOfTwoListsLeavesOutEachListsOwnHiddenColumn()
+        Dim lstrCaption As String = "ExportTest" & Guid.NewGuid.ToString("N")
+        Dim lstrFile As String = Path.Combine(Path.GetTempPath(), lstrCaption & ".txt")
+        Using lobjOwner As New Form, lobjList As New InheritedList.InheritedList, lobjList2 As New InheritedList.InheritedList
+            lobjOwner.Controls.Add(lobjList)
+            lobjOwner.Controls.Add(lobjList2)
+            lobjList.SetMessage("0||1|3|-1~SYMBOL|QTY|PRICE~S|N|N~80|0|60~0|1|2~INFY|20|1500.5")
+            lobjList.ControlIndex = 1
+            lobjList.Title = "Orders"
+            lobjList2.SetMessage("0||1|3|-1~CLIENT|CODE|AMOUNT~S|S|N~80|60|0~0|1|2~C1|X|700")
+            lobjList2.ControlIndex = 2
+            lobjList2.Title = "Clients"
+            frmExport.FormName = lstrCaption
+            frmExport.UserName = "DEALER1"
+            frmExport.ListViewCtl1 = lobjList
+            frmExport.ListViewCtl2 = lobjList2
+            Using lobjExport As New frmExport
+                lobjExport.Show()
+                CType(lobjExport.Controls.Find("rbExcel", True)(0), RadioButton).Checked = True
+                CType(lobjExport.Controls.Find("btnExport", True)(0), Button).PerformClick()
+                Dim ldtmUntil As Date = Date.Now.AddSeconds(30)
+                While Not File.Exists(lstrFile) AndAlso Date.Now < ldtmUntil
+                    Application.DoEvents()
+                    Threading.Thread.Sleep(10)
+                End While
+            End Using
+            frmExport.ListViewCtl2 = Nothing
+        End Using
+        Try
+            Dim larrLines As String() = File.ReadAllLines(lstrFile)
+            Assert.Equal({"SYMBOL", "PRICE"}, larrLines(1).TrimEnd(CChar(vbTab)).Split(CChar(vbTab)))
+            Assert.Equal({"INFY", "1500.50"}, larrLines(2).TrimEnd(CChar(vbTab)).Split(CChar(vbTab)))
+            Assert.Equal("Clients", larrLines(4).TrimEnd(CChar(vbTab)))
+            Assert.Equal({"CLIENT", "CODE"}, larrLines(5).TrimEnd(CChar(vbTab)).Split(CChar(vbTab)))
+            Assert.Equal({"C1", "X"}, larrLines(6).TrimEnd(CChar(vbTab)).Split(CChar(vbTab)))
+        Finally
+            File.Delete(lstrFile)
+        End Try
+    End Sub
 End Class

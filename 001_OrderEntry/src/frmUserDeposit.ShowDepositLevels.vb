@@ -49,9 +49,9 @@ Partial Public Class frmUserDeposit
             ReDim Preserve chkOptionC(mLevelCount - 1)
         End If
         Dim i As Integer = 0
-        ' The block runs at most once, with i fixed at 0, and only when at least one level was
-        ' fetched.
-        If i < mLevelCount Then
+        ' The block runs once per fetched level, with i as the row index, and only when at least
+        ' one level was fetched.
+        For i = 0 To mLevelCount - 1
             ' Each list entry must be an Integer array. Any other element type makes CType throw
             ' InvalidCastException.
             Dim levelValues As Integer() = CType(levelDetails(i), Integer())
@@ -396,7 +396,7 @@ Partial Public Class frmUserDeposit
                     txtModeLocked(i).Enabled = False
                 End If
             End If
-        End If
+        Next
 
     End Sub
 End Class

@@ -117,6 +117,46 @@ Public Class useradminTests
         Assert.Contains(lstrIdentifier & vbTab & "T9" & vbTab & "B7", lobjListed.Single())
     End Sub
 
+    ' An identifier added at NSE and opened again with Edit shows each code in its own box: the
+    ' terminal and the vendor code come back where the user typed them.
+    <Fact>
+    Public Sub AnExchangeIdentifierEditedShowsTheCodesItWasBuiltFrom()
+        Dim lobjUser As New ProgramRun.User()
+        Dim lobjShown As String() = Nothing
+        lobjUser.Add("the exchange identifiers", ProgramRun.Menu("mntUserExchangeIdentifier_Click"))
+        lobjUser.Add("a new identifier", Function(m)
+                                             Dim lfrmWindow As frmUserExchangeIdentifier = ProgramRun.Open(Of frmUserExchangeIdentifier)()
+                                             If lfrmWindow Is Nothing Then Return False
+                                             lfrmWindow.btnAdd.PerformClick()
+                                             lfrmWindow.txtUserId.Text = "DEMO"
+                                             gobjUtilityEMS.SetExchangeId(lfrmWindow.cmbExchange, Constants.General.EX_NSE_VALUE)
+                                             gobjUtilityEMS.SetMarketId(lfrmWindow.cmbMarket, Constants.General.MKT_EQUITY_VALUE)
+                                             lfrmWindow.txtBrokerId.Text = "B7"
+                                             lfrmWindow.txtTraderID.Text = "T9"
+                                             lfrmWindow.txtPincode.Text = "400001"
+                                             lfrmWindow.txtBrCode.Text = "123"
+                                             lfrmWindow.txtTerminalID.Text = "045"
+                                             Press(lfrmWindow.btnSave)
+                                             Return True
+                                         End Function)
+        lobjUser.WaitForMessage(1)
+        lobjUser.Add("the identifier edited", Function(m)
+                                                  Dim lfrmWindow As frmUserExchangeIdentifier = ProgramRun.Open(Of frmUserExchangeIdentifier)()
+                                                  If lfrmWindow.ctlExchangeIdentifier.Items.Count = 0 Then Return False
+                                                  lfrmWindow.ctlExchangeIdentifier.Items(0).Selected = True
+                                                  Press(lfrmWindow.btnEdit)
+                                                  Return True
+                                              End Function)
+        lobjUser.Add("its codes", Function(m)
+                                      Dim lfrmWindow As frmUserExchangeIdentifier = ProgramRun.Open(Of frmUserExchangeIdentifier)()
+                                      If lfrmWindow.txtPincode.Text.Length = 0 Then Return False
+                                      lobjShown = {lfrmWindow.txtPincode.Text, lfrmWindow.txtBrCode.Text, lfrmWindow.txtTerminalID.Text, lfrmWindow.txtPrgCode.Text, lfrmWindow.txtVenderCode.Text}
+                                      Return True
+                                  End Function)
+        lobjUser.Run("ADMIN", "admin123")
+        Assert.Equal({"400001", "123", "045", Constants.General.PROGRAM_CODE_ONE, Constants.General.NSE_VENDOR_CODE}, lobjShown)
+    End Sub
+
     ' A role made on the server is found by its name and has no users of the login id typed; the
     ' user found by login id and added to it and saved is what the server lists as its users then.
     <Fact>

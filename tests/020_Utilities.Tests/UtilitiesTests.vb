@@ -91,4 +91,23 @@ Public Class UtilitiesTests
         End Try
     End Sub
 
+    ' The session's exchanges as the login hands them on, the tables sized by the highest ids that
+    ' it names (market 9): NSE (2) with its equity (1) and repo (9) markets. With all exchanges
+    ' chosen, the market list holds every market of the session, the highest one too.
+    <Fact>
+    Public Sub AllExchangesListEveryMarketOfTheSession()
+        Dim lintExchanges(7) As Integer
+        Dim lintMarkets(7, 9) As Integer
+        Dim lintSegments(7, 9, 6) As Integer
+        lintExchanges(2) = 2
+        lintMarkets(2, 1) = 1
+        lintMarkets(2, 9) = 9
+        UtilityEMS.GetInstance.InitializeEMS(lintExchanges, lintMarkets, lintSegments, 9, 6, Nothing)
+        Using lobjExchange As New ComboBox(), lobjMarket As New ComboBox()
+            lobjExchange.Text = "All"
+            UtilityEMS.GetInstance.OnExchangesChangedNEW(lobjExchange, lobjMarket, Nothing, False)
+            Assert.Equal(New Object() {"F&O", "EQUITY", "REPO"}, lobjMarket.Items.Cast(Of Object)().ToArray())
+        End Using
+    End Sub
+
 End Class

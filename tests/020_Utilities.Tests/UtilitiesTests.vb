@@ -110,4 +110,11 @@ Public Class UtilitiesTests
         End Using
     End Sub
 
+    ' A quantity of an order window typed with a thousands separator: the check refuses it as no
+    ' valid number, as the windows read a quantity that passed it with Long.Parse.
+    <Fact>
+    Public Sub AQuantityWithAThousandsSeparatorIsRefused()
+        Assert.Equal("The quantity is not a valid number.", UtilityValidateChar.ValidateVolume("1,000", 9999999999L, 1L, 0, False))
+    End Sub
+
 End Class

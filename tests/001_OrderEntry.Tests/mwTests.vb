@@ -151,4 +151,28 @@ Public Class mwTests
         Assert.Equal(frmMultiLegMW_1.HIDE_HEADER, lstrHeaderMenu)
     End Sub
 
+    ' A watch's request with direct broadcast on, split as SendMessagesOverSocket splits it: the
+    ' main feed's keys stay in the main request, the relay's (ZALVITRO equity) go to the relay's
+    ' request each with its token from the downloaded masters (0 for a scrip that they don't hold,
+    ' 509), and a request with none of the relay's keys leaves the relay nothing to send.
+    <Fact>
+    Public Sub TheRelaysRequestHoldsOnlyItsOwnKeysEachWithItsToken()
+        Dim lobjUser As New ProgramRun.User(True)
+        Dim lobjSplit As Func(Of String, String()) = Function(pstrMessage)
+                                                         Dim lstrRelay As String = ""
+                                                         Dim lblnBoltPlus, lblnOpen As Boolean
+                                                         modMDI.AppendActualTokenToMessage(pstrMessage, lstrRelay, lblnBoltPlus, lblnOpen)
+                                                         Return {pstrMessage, lstrRelay}
+                                                     End Function
+        Dim lstrOnlyMain As String() = Nothing, lstrBoth As String() = Nothing
+        lobjUser.Add("the watch's requests, split", Function(m)
+                                                        lstrOnlyMain = lobjSplit("OPEN|DEMO|KEY1|2|35001^2^2")
+                                                        lstrBoth = lobjSplit("OPEN|DEMO|KEY1|1|500^1^1~509^1^1~35001^2^2")
+                                                        Return True
+                                                    End Function)
+        lobjUser.Run()
+        Assert.Equal({"OPEN|DEMO|KEY1|2|35001^2^2", ""}, lstrOnlyMain)
+        Assert.Equal({"OPEN|DEMO|KEY1|1|35001^2^2", "OPEN|DEMO|KEY1|1|500^1^1^500~509^1^1^0"}, lstrBoth)
+    End Sub
+
 End Class

@@ -173,6 +173,30 @@ Public Class settingsTests
         Assert.Equal({True, True}, lobjShown.ToArray())
     End Sub
 
+    ' The relay's settings beside the program, with a comment among its keys as such files often
+    ' have: the relay's start (SaveMulticastSettings) gives each segment's multicast interface this
+    ' machine's address.
+    <Fact>
+    Public Sub TheRelaysStartSetsItsInterfacesPastACommentInItsSettings()
+        Dim lstrConfig As String = IO.Path.Combine(Application.StartupPath, "DirectController.exe.config")
+        Dim lstrValues As String()
+        IO.File.WriteAllText(lstrConfig, "<?xml version=""1.0"" encoding=""utf-8""?>" & vbLf & "<configuration>" & vbLf & "  <appSettings>" & vbLf &
+                                         "    <!-- the interface of each segment -->" & vbLf &
+                                         String.Concat({"BSEEQ", "ZALVITRODerivative", "ZALVITROCurrency", "ZALVITROCommodity"}.Select(Function(k) "    <add key=""" & k & "MultiCastInterfaceIP"" value=""192.0.2.7"" />" & vbLf)) &
+                                         "  </appSettings>" & vbLf & "</configuration>" & vbLf)
+        Try
+            modMDI.SaveMulticastSettings()
+            Dim lobjConfig As New Xml.XmlDocument()
+            lobjConfig.Load(lstrConfig)
+            lstrValues = lobjConfig.SelectNodes("configuration/appSettings/add").Cast(Of Xml.XmlElement)().Select(Function(e) e.GetAttribute("value")).ToArray()
+        Finally
+            IO.File.Delete(lstrConfig)
+        End Try
+        Assert.Equal(4, lstrValues.Length)
+        Assert.DoesNotContain("192.0.2.7", lstrValues)
+        Assert.Single(lstrValues.Distinct())
+    End Sub
+
     ' The multicast settings (the connection settings' button in the user settings) refuse a port
     ' that no socket can have, and say so, before anything is saved.
     <Fact>

@@ -135,4 +135,72 @@ Public Class sess2Tests
         Assert.Equal(1, lintMonitors)
     End Sub
 
+    ''' <summary>
+    ''' The user's job: ticks "save window layout" in the user settings and saves them (the message
+    ''' that they were saved answered), then does the rest; the window is cancelled if it has not
+    ''' closed after 30 seconds (the rest is then not done).
+    ''' </summary>
+    Private Shared Function KeepWindowPlaces(ByVal pobjThen As Action(Of frmMDI)) As Func(Of frmMDI, List(Of String), Boolean)
+        Dim lintStep, lintTicks As Integer
+        Return Function(m, t)
+                   Dim lobjSettings As frmUserSettings = ProgramRun.Open(Of frmUserSettings)()
+                   Dim lobjQuestion As Form = ProgramRun.Question()
+                   If lobjQuestion IsNot Nothing AndAlso lobjQuestion IsNot lobjSettings Then
+                       ProgramRun.Answer(lobjQuestion)
+                   ElseIf lintStep = 0 Then
+                       Ribbon(m, "mntUserSettings_Click") : lintStep = 1
+                   ElseIf lintStep = 1 AndAlso lobjSettings IsNot Nothing Then
+                       lobjSettings.chkSaveWindowLayout.Checked = True
+                       lobjSettings.txtmaxqty.Text = "10000"
+                       lobjSettings.txtOrderValue.Text = "100000"
+                       lobjSettings.txtInterestRate.Text = "7"
+                       lobjSettings.txtDividendRate.Text = "1"
+                       lobjSettings.BeginInvoke(New System.Action(AddressOf lobjSettings.butOK.PerformClick)) : lintStep = 2
+                   ElseIf lintStep = 2 AndAlso lobjSettings IsNot Nothing Then
+                       lintTicks += 1
+                       If lintTicks = 300 Then lobjSettings.BeginInvoke(New System.Action(AddressOf lobjSettings.butCancel.PerformClick)) : lintStep = 3
+                   ElseIf lintStep = 2 Then
+                       pobjThen(m)
+                       Return True
+                   ElseIf lintStep = 3 AndAlso lobjSettings Is Nothing Then
+                       Return True
+                   End If
+                   Return False
+               End Function
+    End Function
+
+    ' A user who logs in after another, both keeping their window places, gets his own places: the
+    ' order book that DEMO moved does not open where DEMO left it when ADMIN logs in next (each
+    ' session's settings database closed before it and after the last, as the log out closes it).
+    <Fact>
+    Public Sub TheNextUserDoesNotGetTheWindowPlacesOfTheUserBefore()
+        Dim lobjMoved As New Drawing.Point(37, 41)
+        Dim lintSaved As Integer
+        Dim lblnKept As Boolean
+        Dim lobjNextPlace As Drawing.Point
+        Dim lobjSessions As New List(Of Tuple(Of String, String, Func(Of frmMDI, List(Of String), Boolean))) From {
+            Tuple.Create("ADMIN", "admin123", KeepWindowPlaces(Sub(m) lintSaved += 1)),
+            Tuple.Create("DEMO", "demo123", KeepWindowPlaces(Sub(m)
+                                                                 lintSaved += 1
+                                                                 m.mntOrders_Click()
+                                                                 큕.Globals.gfrmOrders.Location = lobjMoved
+                                                                 큕.Globals.gfrmOrders.Hide()
+                                                                 lblnKept = GUI.FormDetails.WindowsLocationAndSize.Values.Cast(Of GUI.WindowLocationAndSize)().Any(Function(w) w.Location = lobjMoved)
+                                                             End Sub)),
+            Tuple.Create("ADMIN", "admin123", New Func(Of frmMDI, List(Of String), Boolean)(Function(m, t)
+                                                                                                 lobjNextPlace = 큕.Globals.gfrmOrders.Location
+                                                                                                 Return True
+                                                                                             End Function))}
+        Using New ProgramRun.StandInSetup()
+            For Each lobjSession In lobjSessions
+                If gobjSQLLiteUserScreenFieldsCon IsNot Nothing Then gobjSQLLiteUserScreenFieldsCon.Close()
+                ProgramRun.LogIn(lobjSession.Item1, lobjSession.Item2, False, lobjSession.Item3)
+            Next
+            If gobjSQLLiteUserScreenFieldsCon IsNot Nothing Then gobjSQLLiteUserScreenFieldsCon.Close()
+        End Using
+        Assert.Equal(2, lintSaved)
+        Assert.True(lblnKept)
+        Assert.NotEqual(lobjMoved, lobjNextPlace)
+    End Sub
+
 End Class

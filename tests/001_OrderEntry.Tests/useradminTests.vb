@@ -87,23 +87,7 @@ Public Class useradminTests
     Public Sub AnExchangeIdentifierAddedIsListed()
         Dim lobjUser As New ProgramRun.User()
         Dim lobjListed As List(Of String) = Nothing
-        lobjUser.Add("the exchange identifiers", ProgramRun.Menu("mntUserExchangeIdentifier_Click"))
-        lobjUser.Add("a new identifier", Function(m)
-                                             Dim lfrmWindow As frmUserExchangeIdentifier = ProgramRun.Open(Of frmUserExchangeIdentifier)()
-                                             If lfrmWindow Is Nothing Then Return False
-                                             lfrmWindow.btnAdd.PerformClick()
-                                             lfrmWindow.txtUserId.Text = "DEMO"
-                                             gobjUtilityEMS.SetExchangeId(lfrmWindow.cmbExchange, Constants.General.EX_NSE_VALUE)
-                                             gobjUtilityEMS.SetMarketId(lfrmWindow.cmbMarket, Constants.General.MKT_EQUITY_VALUE)
-                                             lfrmWindow.txtBrokerId.Text = "B7"
-                                             lfrmWindow.txtTraderID.Text = "T9"
-                                             lfrmWindow.txtPincode.Text = "400001"
-                                             lfrmWindow.txtBrCode.Text = "123"
-                                             lfrmWindow.txtTerminalID.Text = "045"
-                                             Press(lfrmWindow.btnSave)
-                                             Return True
-                                         End Function)
-        lobjUser.WaitForMessage(1)
+        AddAnExchangeIdentifier(lobjUser)
         lobjUser.Add("the identifier listed", Function(m)
                                                   Dim lfrmWindow As frmUserExchangeIdentifier = ProgramRun.Open(Of frmUserExchangeIdentifier)()
                                                   If lfrmWindow.ctlExchangeIdentifier.Items.Count = 0 Then Return False
@@ -123,23 +107,7 @@ Public Class useradminTests
     Public Sub AnExchangeIdentifierEditedShowsTheCodesItWasBuiltFrom()
         Dim lobjUser As New ProgramRun.User()
         Dim lobjShown As String() = Nothing
-        lobjUser.Add("the exchange identifiers", ProgramRun.Menu("mntUserExchangeIdentifier_Click"))
-        lobjUser.Add("a new identifier", Function(m)
-                                             Dim lfrmWindow As frmUserExchangeIdentifier = ProgramRun.Open(Of frmUserExchangeIdentifier)()
-                                             If lfrmWindow Is Nothing Then Return False
-                                             lfrmWindow.btnAdd.PerformClick()
-                                             lfrmWindow.txtUserId.Text = "DEMO"
-                                             gobjUtilityEMS.SetExchangeId(lfrmWindow.cmbExchange, Constants.General.EX_NSE_VALUE)
-                                             gobjUtilityEMS.SetMarketId(lfrmWindow.cmbMarket, Constants.General.MKT_EQUITY_VALUE)
-                                             lfrmWindow.txtBrokerId.Text = "B7"
-                                             lfrmWindow.txtTraderID.Text = "T9"
-                                             lfrmWindow.txtPincode.Text = "400001"
-                                             lfrmWindow.txtBrCode.Text = "123"
-                                             lfrmWindow.txtTerminalID.Text = "045"
-                                             Press(lfrmWindow.btnSave)
-                                             Return True
-                                         End Function)
-        lobjUser.WaitForMessage(1)
+        AddAnExchangeIdentifier(lobjUser)
         lobjUser.Add("the identifier edited", Function(m)
                                                   Dim lfrmWindow As frmUserExchangeIdentifier = ProgramRun.Open(Of frmUserExchangeIdentifier)()
                                                   If lfrmWindow.ctlExchangeIdentifier.Items.Count = 0 Then Return False
@@ -203,6 +171,30 @@ Public Class useradminTests
         Assert.Equal(2, lobjMessages.Count)
         Assert.Contains("Dealers", lobjMessages(0))
         Assert.Equal({"DEMO"}, lobjUsers)
+    End Sub
+
+    ''' <summary>
+    ''' The user opens the exchange identifiers and adds one for DEMO at NSE's equity market, of
+    ''' pincode 400001, branch 123 and terminal 045, and waits for the server's answer.
+    ''' </summary>
+    Private Shared Sub AddAnExchangeIdentifier(ByVal pobjUser As ProgramRun.User)
+        pobjUser.Add("the exchange identifiers", ProgramRun.Menu("mntUserExchangeIdentifier_Click"))
+        pobjUser.Add("a new identifier", Function(m)
+                                             Dim lfrmWindow As frmUserExchangeIdentifier = ProgramRun.Open(Of frmUserExchangeIdentifier)()
+                                             If lfrmWindow Is Nothing Then Return False
+                                             lfrmWindow.btnAdd.PerformClick()
+                                             lfrmWindow.txtUserId.Text = "DEMO"
+                                             gobjUtilityEMS.SetExchangeId(lfrmWindow.cmbExchange, Constants.General.EX_NSE_VALUE)
+                                             gobjUtilityEMS.SetMarketId(lfrmWindow.cmbMarket, Constants.General.MKT_EQUITY_VALUE)
+                                             lfrmWindow.txtBrokerId.Text = "B7"
+                                             lfrmWindow.txtTraderID.Text = "T9"
+                                             lfrmWindow.txtPincode.Text = "400001"
+                                             lfrmWindow.txtBrCode.Text = "123"
+                                             lfrmWindow.txtTerminalID.Text = "045"
+                                             Press(lfrmWindow.btnSave)
+                                             Return True
+                                         End Function)
+        pobjUser.WaitForMessage(1)
     End Sub
 
     ''' <summary>The trading member window of the exchange limits that the ribbon opens.</summary>

@@ -17,19 +17,8 @@ Public Class FrmExportTests
             lobjList.SetMessage("0||2|3|-1~SYMBOL|QTY|PRICE~S|N|N~80|0|60~0|1|2~INFY|20|1500.5~ACC|5|99.25")
             lobjList.ControlIndex = 1
             lobjList.Title = "Orders"
-            frmExport.FormName = lstrCaption
-            frmExport.UserName = "DEALER1"
             frmExport.ListViewCtl1 = lobjList
-            Using lobjExport As New frmExport
-                lobjExport.Show()
-                CType(lobjExport.Controls.Find("rbExcel", True)(0), RadioButton).Checked = True
-                CType(lobjExport.Controls.Find("btnExport", True)(0), Button).PerformClick()
-                Dim ldtmUntil As Date = Date.Now.AddSeconds(30)
-                While Not File.Exists(lstrFile) AndAlso Date.Now < ldtmUntil
-                    Application.DoEvents()
-                    Threading.Thread.Sleep(10)
-                End While
-            End Using
+            ExportToExcel(lstrCaption, lstrFile)
         End Using
         Try
             Dim larrLines As String() = File.ReadAllLines(lstrFile)
@@ -57,20 +46,9 @@ Public Class FrmExportTests
             lobjList2.SetMessage("0||1|3|-1~CLIENT|CODE|AMOUNT~S|S|N~80|60|0~0|1|2~C1|X|700")
             lobjList2.ControlIndex = 2
             lobjList2.Title = "Clients"
-            frmExport.FormName = lstrCaption
-            frmExport.UserName = "DEALER1"
             frmExport.ListViewCtl1 = lobjList
             frmExport.ListViewCtl2 = lobjList2
-            Using lobjExport As New frmExport
-                lobjExport.Show()
-                CType(lobjExport.Controls.Find("rbExcel", True)(0), RadioButton).Checked = True
-                CType(lobjExport.Controls.Find("btnExport", True)(0), Button).PerformClick()
-                Dim ldtmUntil As Date = Date.Now.AddSeconds(30)
-                While Not File.Exists(lstrFile) AndAlso Date.Now < ldtmUntil
-                    Application.DoEvents()
-                    Threading.Thread.Sleep(10)
-                End While
-            End Using
+            ExportToExcel(lstrCaption, lstrFile)
             frmExport.ListViewCtl2 = Nothing
         End Using
         Try
@@ -84,4 +62,24 @@ Public Class FrmExportTests
             File.Delete(lstrFile)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' The export screen opened for the lists set, as DEALER1 under the caption given, and its
+    ''' Excel export pressed; waits until the stand-in's file is written.
+    ''' </summary>
+    Private Shared Sub ExportToExcel(ByVal pstrCaption As String, ByVal pstrFile As String)
+        frmExport.FormName = pstrCaption
+        frmExport.UserName = "DEALER1"
+        Using lobjExport As New frmExport
+            lobjExport.Show()
+            CType(lobjExport.Controls.Find("rbExcel", True)(0), RadioButton).Checked = True
+            CType(lobjExport.Controls.Find("btnExport", True)(0), Button).PerformClick()
+            Dim ldtmUntil As Date = Date.Now.AddSeconds(30)
+            While Not File.Exists(pstrFile) AndAlso Date.Now < ldtmUntil
+                Application.DoEvents()
+                Threading.Thread.Sleep(10)
+            End While
+        End Using
+    End Sub
+
 End Class

@@ -10,7 +10,9 @@ Public Class Browser
             End If
 
             If pstrURL.Trim.ToUpper.StartsWith("HTTP") OrElse pstrURL.Trim.ToUpper.StartsWith("WWW") Then
-                ItemBrowser.Navigate(pstrURL)
+                Dim strTarget As String = pstrURL.Trim
+                If strTarget.ToUpper.StartsWith("WWW") Then strTarget = "http://" & strTarget
+                ItemBrowser.Navigate(strTarget)
             Else
                 If pstrURL.Contains("font") Then
                     pstrURL = "<html><body color=#FFFFFF bgcolor=#e0e0e0><font color=goldenrod>" & pstrURL & "</font></body></head>"
@@ -21,7 +23,8 @@ Public Class Browser
             End If
 
         Catch e As Exception
-
+            Me.Visibility = System.Windows.Visibility.Hidden
+            System.Windows.MessageBox.Show(e.Message)
         End Try
 
     End Sub

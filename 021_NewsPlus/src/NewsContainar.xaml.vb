@@ -115,6 +115,7 @@ Public Class NewsContainar
                 ' Walks the feed backwards, so the feed's last item is added first and the panel
                 ' lists items in reverse feed order.
                 For l As Integer = feed.Items.Count - 1 To 0 Step -1
+                    If feed.Items(l).Title Is Nothing OrElse feed.Items(l).Links.Count = 0 Then Continue For
                     Dim desp As String
                     If feed.Items(l).Summary IsNot Nothing Then
                         ' For summaries that open with a link, only the text after the first

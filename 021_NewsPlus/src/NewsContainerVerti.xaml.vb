@@ -48,6 +48,7 @@ Partial Public Class NewsContainerVerti
                 ' Walks the feed from last to first, so the list holds items in reverse feed
                 ' order.
                 For lintRow = feed.Items.Count - 1 To 0 Step -1
+                    If feed.Items(lintRow).Title Is Nothing OrElse feed.Items(lintRow).Links.Count = 0 Then Continue For
                     Dim lstrDescription As String
                     If feed.Items(lintRow).Summary IsNot Nothing Then
                         ' A summary that opens with a link drops everything up to and including
@@ -63,8 +64,8 @@ Partial Public Class NewsContainerVerti
                         lstrDescription = ""
                     End If
 
-                    ' The first link is the item URL; an item with no title or link throws and
-                    ' ends the load.
+                    ' The first link is the item URL; an item with no title or link is skipped
+                    ' above.
                     Dim lobjItem As New NewsItem(feed.Items(lintRow).Title.Text, feed.Items(lintRow).Links(0).Uri.ToString().Trim(), lstrDescription.ToString(), feed.Items(lintRow).PublishDate.DateTime)
                     ' Feed items always get brush 2 and are never marked read.
                     lobjItem.SetBrush(2)

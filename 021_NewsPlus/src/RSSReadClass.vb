@@ -69,8 +69,8 @@ Public Class RSSReadClass
     End Function
 
     ''' <summary>
-    ''' Returns Nothing for a null document or any parse error, such as a missing child, a bad date
-    ''' or a bad link. One malformed item therefore drops the whole feed.
+    ''' Returns Nothing for a null document or any parse error, such as a missing description, a bad
+    ''' date or a bad link. One malformed item therefore drops the whole feed.
     ''' </summary>
     Private Shared Function ConvertXmlDocumentToRssFeed(ByVal pobjXMLDocument As XmlDocument, ByVal pstrUrl As String) As SyndicationFeed
         Try
@@ -95,9 +95,10 @@ Public Class RSSReadClass
             Dim objSyndicationLst As List(Of SyndicationItem) = New List(Of SyndicationItem)()
             Dim objItemNodes As XmlNodeList = pobjXMLDocument.SelectNodes("/rss/channel/item")
             For Each objItem As Xml.XmlNode In objItemNodes
+                ' Item("title") returns Nothing when the child is absent; such an item, or one with
+                ' no link, is skipped.
+                If objItem.Item("title") Is Nothing OrElse objItem.Item("link") Is Nothing Then Continue For
                 Dim objSyndicationItem As SyndicationItem = New SyndicationItem()
-                ' Item("title") returns Nothing when the child is absent. The resulting exception
-                ' ends the loop through the Catch.
                 objSyndicationItem.Title = New TextSyndicationContent(objItem.Item("title").InnerText)
                 objSyndicationItem.Summary = New TextSyndicationContent(objItem.Item("description").InnerText)
                 objSyndicationItem.LastUpdatedTime = DateTime.Parse(objItem.Item("pubDate").InnerText)

@@ -29,17 +29,18 @@ Public Class RSSReadClass
             objResolver.Proxy = objproxy
             Dim objxmlsetting As XmlReaderSettings = New XmlReaderSettings()
             objxmlsetting.XmlResolver = objResolver
-            Dim webClient As WebClient = New WebClient()
-            webClient.Proxy = objproxy
+            Using webClient As WebClient = New WebClient()
+                webClient.Proxy = objproxy
 
-            Dim xmlDoc As XmlDocument = New XmlDocument()
-            ' With no resolver, external resources are not fetched while the downloaded feed is
-            ' parsed.
-            xmlDoc.XmlResolver = Nothing
-            Dim rssStream As System.IO.Stream
-            rssStream = webClient.OpenRead(pstrUrl)
-            xmlDoc.Load(rssStream)
-            Return xmlDoc
+                Dim xmlDoc As XmlDocument = New XmlDocument()
+                ' With no resolver, external resources are not fetched while the downloaded feed is
+                ' parsed.
+                xmlDoc.XmlResolver = Nothing
+                Using rssStream As System.IO.Stream = webClient.OpenRead(pstrUrl)
+                    xmlDoc.Load(rssStream)
+                End Using
+                Return xmlDoc
+            End Using
 
         Catch ex As Exception
             ' Only the first 407 since the flag was last cleared shows a message. The settings
@@ -53,9 +54,10 @@ Public Class RSSReadClass
             Trace.WriteLine("Error in ReadXmlDocument." & ex.Message)
             Dim xmlDoc As New XmlDocument
             xmlDoc.InnerXml = "<rss><channel>" & _
-                                "<title>" & ex.Message & "</title>" & _
+                                "<title></title>" & _
                                 "</channel> " & _
                             "</rss>"
+            xmlDoc.SelectSingleNode("/rss/channel/title").InnerText = ex.Message
             Return xmlDoc
         End Try
 

@@ -388,10 +388,12 @@ Public Class SQLDataAccess
                 lstrDbRecord.Append(pColumnName(lintCount))
                 lstrDbRecord.Append(" = ")
 
-                ' Only String values become parameters here; Char and DateTime values are written
-                ' as their text.
+                ' Only String values become parameters here; DateTime values become quoted
+                ' literals, and Char values are written as their text.
                 If pValues(lintCount).GetType().Name = "String" Then
                     lstrDbRecord.Append(AddValueParameter(lobjCommand, pValues(lintCount)))
+                ElseIf pValues(lintCount).GetType().Name = "DateTime" Then
+                    lstrDbRecord.Append(GetDateValue(pValues(lintCount)))
                 Else
                     lstrDbRecord.Append(pValues(lintCount))
                 End If
@@ -417,6 +419,8 @@ Public Class SQLDataAccess
                         OrElse pConditionValue(lintCount).GetType().Name.Trim().ToUpper() = "Char".ToUpper() Then
 
                         lstrDbRecord.Append(AddValueParameter(lobjCommand, pConditionValue(lintCount)))
+                    ElseIf pConditionValue(lintCount).GetType().Name = "DateTime" Then
+                        lstrDbRecord.Append(GetDateValue(pConditionValue(lintCount)))
                     Else
                         lstrDbRecord.Append(pConditionValue(lintCount))
                     End If
@@ -519,6 +523,8 @@ Public Class SQLDataAccess
                                 OrElse pConditionValue(lintCount).GetType().Name.Trim().ToUpper() = "Char".ToUpper() Then
 
                                 lstrSelectQuery.Append(AddValueParameter(lobjCommand, pConditionValue(lintCount)))
+                            ElseIf pConditionValue(lintCount).GetType().Name = "DateTime" Then
+                                lstrSelectQuery.Append(GetDateValue(pConditionValue(lintCount)))
                             Else
                                 lstrSelectQuery.Append(pConditionValue(lintCount))
                             End If
@@ -534,6 +540,8 @@ Public Class SQLDataAccess
                                 OrElse pConditionValue(lintCount).GetType().Name.Trim().ToUpper() = "Char".ToUpper() Then
 
                                 lstrSelectQuery.Append(AddValueParameter(lobjCommand, pConditionValue(lintCount)))
+                            ElseIf pConditionValue(lintCount).GetType().Name = "DateTime" Then
+                                lstrSelectQuery.Append(GetDateValue(pConditionValue(lintCount)))
                             Else
                                 lstrSelectQuery.Append(pConditionValue(lintCount))
                             End If
@@ -618,6 +626,8 @@ Public Class SQLDataAccess
                                 OrElse pConditionValue(lintCount).GetType().Name.Trim().ToUpper() = "Char".ToUpper() Then
 
                                 lstrSelectQuery.Append(AddValueParameter(lobjCommand, pConditionValue(lintCount)))
+                            ElseIf pConditionValue(lintCount).GetType().Name = "DateTime" Then
+                                lstrSelectQuery.Append(GetDateValue(pConditionValue(lintCount)))
                             Else
                                 lstrSelectQuery.Append(pConditionValue(lintCount))
                             End If
@@ -633,6 +643,8 @@ Public Class SQLDataAccess
                                 OrElse pConditionValue(lintCount).GetType().Name.Trim().ToUpper() = "Char".ToUpper() Then
 
                                 lstrSelectQuery.Append(AddValueParameter(lobjCommand, pConditionValue(lintCount)))
+                            ElseIf pConditionValue(lintCount).GetType().Name = "DateTime" Then
+                                lstrSelectQuery.Append(GetDateValue(pConditionValue(lintCount)))
                             Else
                                 lstrSelectQuery.Append(pConditionValue(lintCount))
                             End If

@@ -218,12 +218,14 @@ Public Class SQLiteDataAccess
                 For i As Integer = 0 To pColumnName.Count - 1
                     lsbQuery.Append(pColumnName(i))
                     lsbQuery.Append(" = ")
-                    ' Only strings are quoted, with apostrophes doubled. Every other value,
-                    ' DateTime included, is appended as its ToString text.
+                    ' Only strings are quoted, with apostrophes doubled, and DateTime values go
+                    ' through GetDateValue. Every other value is appended as its ToString text.
                     If pValues(i).GetType().Name = "String" Then
                         lsbQuery.Append("'")
                         lsbQuery.Append(CStr(pValues(i)).Replace("'", "''"))
                         lsbQuery.Append("'")
+                    ElseIf pValues(i).GetType().Name = "DateTime" Then
+                        lsbQuery.Append(GetDateValue(pValues(i)))
                     Else
                         lsbQuery.Append(pValues(i))
                     End If
@@ -243,6 +245,8 @@ Public Class SQLiteDataAccess
                             lsbQuery.Append("'")
                             lsbQuery.Append(CStr(pConditionValue(i)).Replace("'", "''"))
                             lsbQuery.Append("'")
+                        ElseIf pConditionValue(i).GetType().Name = "DateTime" Then
+                            lsbQuery.Append(GetDateValue(pConditionValue(i)))
                         Else
                             lsbQuery.Append(pConditionValue(i))
                         End If
@@ -322,6 +326,8 @@ Public Class SQLiteDataAccess
                                 lsbQuery.Append("'")
                                 lsbQuery.Append(CStr(pConditionValue(i)).Replace("'", "''"))
                                 lsbQuery.Append("'")
+                            ElseIf pConditionValue(i).GetType().Name = "DateTime" Then
+                                lsbQuery.Append(GetDateValue(pConditionValue(i)))
                             Else
                                 lsbQuery.Append(pConditionValue(i))
                             End If
@@ -336,6 +342,8 @@ Public Class SQLiteDataAccess
                                 lsbQuery.Append("'")
                                 lsbQuery.Append(CStr(pConditionValue(i)).Replace("'", "''"))
                                 lsbQuery.Append("'")
+                            ElseIf pConditionValue(i).GetType().Name = "DateTime" Then
+                                lsbQuery.Append(GetDateValue(pConditionValue(i)))
                             Else
                                 lsbQuery.Append(pConditionValue(i))
                             End If
@@ -386,6 +394,8 @@ Public Class SQLiteDataAccess
                                 lsbQuery.Append("'")
                                 lsbQuery.Append(CStr(pConditionValue(i)).Replace("'", "''"))
                                 lsbQuery.Append("'")
+                            ElseIf pConditionValue(i).GetType().Name = "DateTime" Then
+                                lsbQuery.Append(GetDateValue(pConditionValue(i)))
                             Else
                                 lsbQuery.Append(pConditionValue(i))
                             End If
@@ -400,6 +410,8 @@ Public Class SQLiteDataAccess
                                 lsbQuery.Append("'")
                                 lsbQuery.Append(CStr(pConditionValue(i)).Replace("'", "''"))
                                 lsbQuery.Append("'")
+                            ElseIf pConditionValue(i).GetType().Name = "DateTime" Then
+                                lsbQuery.Append(GetDateValue(pConditionValue(i)))
                             Else
                                 lsbQuery.Append(pConditionValue(i))
                             End If
@@ -433,10 +445,10 @@ Public Class SQLiteDataAccess
     Function FireQuery(ByVal pstrQuery As String) As Boolean Implements IDataAccess.FireQuery
         Try
             If mobjConnection IsNot Nothing Then
-                Dim lobjCommand As SQLiteCommand
-                lobjCommand = mobjConnection.CreateCommand()
-                lobjCommand.CommandText = pstrQuery
-                lobjCommand.ExecuteNonQuery()
+                Using lobjCommand As SQLiteCommand = mobjConnection.CreateCommand()
+                    lobjCommand.CommandText = pstrQuery
+                    lobjCommand.ExecuteNonQuery()
+                End Using
                 Return True
             End If
         Catch ex As Exception
@@ -451,11 +463,12 @@ Public Class SQLiteDataAccess
                 ' No lock is taken here either. The result is filled into a new table on each
                 ' call.
                 Dim ldtData As New DataTable
-                Dim lobjCommand As SQLiteCommand
-                lobjCommand = mobjConnection.CreateCommand()
-                lobjCommand.CommandText = pstrQuery
-                Dim adapter As SQLiteDataAdapter = New SQLiteDataAdapter(lobjCommand)
-                adapter.Fill(ldtData)
+                Using lobjCommand As SQLiteCommand = mobjConnection.CreateCommand()
+                    lobjCommand.CommandText = pstrQuery
+                    Using adapter As SQLiteDataAdapter = New SQLiteDataAdapter(lobjCommand)
+                        adapter.Fill(ldtData)
+                    End Using
+                End Using
                 Return ldtData
             End If
         Catch ex As Exception

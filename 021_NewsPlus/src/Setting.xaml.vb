@@ -17,10 +17,12 @@ Partial Public Class Setting
         If System.IO.File.Exists(System.AppDomain.CurrentDomain.BaseDirectory & "/NewsPlusSettings.txt") Then
             Dim strDecryptedText As String
             Dim lstString() As String = System.IO.File.ReadAllLines(System.AppDomain.CurrentDomain.BaseDirectory & "/NewsPlusSettings.txt")
-            ' The file needs at least two lines, because ElementAt(1) throws on a shorter file
-            ' before the length checks run.
-            strDecryptedText = EncryptDecrypt.InternalDecrypt(lstString.ElementAt(1))
-            lstString(1) = strDecryptedText
+            ' Decryption runs only when a second line exists, because ElementAt(1) throws on a
+            ' shorter file.
+            If lstString.Length >= 2 Then
+                strDecryptedText = EncryptDecrypt.InternalDecrypt(lstString.ElementAt(1))
+                lstString(1) = strDecryptedText
+            End If
             ' Files with four or more lines leave all fields empty.
             If lstString.Length = 3 Then
                 txtUsername.Text = lstString(0)
@@ -80,16 +82,14 @@ Partial Public Class Setting
 
             strEncryptPassword = EncryptDecrypt.InternalEncrypt(dt(1))
             dt(1) = strEncryptPassword
-            If System.IO.File.Exists(System.AppDomain.CurrentDomain.BaseDirectory & "/NewsPlusSettings.txt") Then
-                System.IO.File.WriteAllLines(System.AppDomain.CurrentDomain.BaseDirectory & "/NewsPlusSettings.txt", dt)
-            End If
+            System.IO.File.WriteAllLines(System.AppDomain.CurrentDomain.BaseDirectory & "/NewsPlusSettings.txt", dt)
 
 
             MessageBox.Show("Data Saved Successfully.", AppTitle)
 
             Me.Close()
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, AppTitle)
         End Try
     End Sub
 #End Region

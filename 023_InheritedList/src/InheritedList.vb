@@ -427,16 +427,19 @@ Public Class InheritedList
             ' added.
             Call SuspendLayout()
             BeginUpdate()
-            Items.Clear()
-            PopulateColumns()
-            PopulateLiveMatrix()
-            If (mblnAutoAdjustSize) Then
-                SizeToFitGrid()
-            End If
+            Try
+                Items.Clear()
+                PopulateColumns()
+                PopulateLiveMatrix()
+                If (mblnAutoAdjustSize) Then
+                    SizeToFitGrid()
+                End If
 
-            AddListView()
-            EndUpdate()
-            Me.ResumeLayout(True)
+                AddListView()
+            Finally
+                EndUpdate()
+                Me.ResumeLayout(True)
+            End Try
         Catch ex As Exception
             WriteLog(CONST_PROCESSDATA & ex.StackTrace)
 
@@ -1533,7 +1536,7 @@ Public Class InheritedList
                     objShadowMargin = New ColorInfo(lintTotalNumberRows + 1) {}
 
                     For Each lobjInfoInLoop As ColorInfo In lobjInfoCollection
-                        If lobjInfoInLoop.Priority <= objShadowMargin.Length AndAlso objShadowMargin(lobjInfoInLoop.Priority) Is Nothing Then
+                        If lobjInfoInLoop.Priority < objShadowMargin.Length AndAlso objShadowMargin(lobjInfoInLoop.Priority) Is Nothing Then
                             objShadowMargin(lobjInfoInLoop.Priority) = lobjInfoInLoop
                         Else
                             If lshadowQueue Is Nothing Then
@@ -1585,7 +1588,7 @@ Public Class InheritedList
                                                     If lobjShadowMargin.BackColor.Equals(Nothing) = False Then
                                                         Items(lintRowIndex).BackColor = lobjShadowMargin.BackColor
                                                     End If
-                                                    If lobjShadowMargin.Equals(Nothing) = False Then
+                                                    If lobjShadowMargin.ForeColor.Equals(Nothing) = False Then
                                                         Items(lintRowIndex).ForeColor = lobjShadowMargin.ForeColor
                                                     End If
                                                 Catch ex As Exception
@@ -1615,7 +1618,7 @@ Public Class InheritedList
                                             If lobjShadowMargin.BackColor.Equals(Nothing) = False Then
                                                 Items(pintRowNum).BackColor = lobjShadowMargin.BackColor
                                             End If
-                                            If lobjShadowMargin.Equals(Nothing) = False Then
+                                            If lobjShadowMargin.ForeColor.Equals(Nothing) = False Then
                                                 Items(pintRowNum).ForeColor = lobjShadowMargin.ForeColor
                                             End If
                                         Catch ex As Exception

@@ -59,7 +59,7 @@ Partial Public Class InheritedVirtualListfast
                                     ' CLng rounds a fractional string to the nearest even
                                     ' whole number, so "12.5" becomes 12 and "13.5" becomes
                                     ' 14.
-                                    objFInfo(pintSubItemIndex).SetValue(lobjObject, CLng(lstrValue))
+                                    objFInfo(pintSubItemIndex).SetValue(lobjObject, Convert.ChangeType(CLng(lstrValue), objFInfo(pintSubItemIndex).FieldType))
 
                                 Case VB_DATE_STRING, VB_DATETIME_STRING
                                     ' CDate parses with the current culture's date format, so
@@ -70,10 +70,10 @@ Partial Public Class InheritedVirtualListfast
                                 Case VB_LONG_STRING, VB_DOUBLE_STRING
                                     'If the Column is avgprice only...
                                     If pblnIsRoundOff = True Then
-                                        objFInfo(pintSubItemIndex).SetValue(lobjObject, CDbl(lstrValue))
+                                        objFInfo(pintSubItemIndex).SetValue(lobjObject, Convert.ChangeType(CDbl(lstrValue), objFInfo(pintSubItemIndex).FieldType))
                                     Else
                                         'Dialing round only for average price except substring
-                                        objFInfo(pintSubItemIndex).SetValue(lobjObject, CDbl(lstrValue))
+                                        objFInfo(pintSubItemIndex).SetValue(lobjObject, Convert.ChangeType(CDbl(lstrValue), objFInfo(pintSubItemIndex).FieldType))
                                     End If
 
                                 Case Else
@@ -96,7 +96,7 @@ Partial Public Class InheritedVirtualListfast
 
                         Catch ex As Exception
                             Logger.WriteLog(EXCEPTION_IN_SET_DATA_IN_COLUMNS_VB_UNKNOWN & ex.Message)
-                            Logger.WriteLog(ERROR_IN_FIELD_NAME & objFInfo(pintSubItemIndex).Name.ToString & FIELD_TYPE & objFInfo(pintSubItemIndex).FieldType.ToString & FIELD_VALUE & lstrValue)
+                            Logger.WriteLog(ERROR_IN_FIELD_NAME & objFInfoLastrow(pintSubItemIndex).Name.ToString & FIELD_TYPE & objFInfoLastrow(pintSubItemIndex).FieldType.ToString & FIELD_VALUE & lstrValue)
                         End Try
                     End If
                 End If
@@ -129,7 +129,7 @@ Partial Public Class InheritedVirtualListfast
                         Try
                             Select Case objFInfo(pintSubItemIndex).FieldType.ToString.ToUpper
                                 Case VB_SHORT_STRING, VB_INT_STRING
-                                    objFInfo(pintSubItemIndex).SetValue(lobjObject, CLng(lstrValue))
+                                    objFInfo(pintSubItemIndex).SetValue(lobjObject, Convert.ChangeType(CLng(lstrValue), objFInfo(pintSubItemIndex).FieldType))
 
                                 Case VB_DATE_STRING, VB_DATETIME_STRING
                                     objFInfo(pintSubItemIndex).SetValue(lobjObject, CDate(lstrValue))
@@ -137,10 +137,10 @@ Partial Public Class InheritedVirtualListfast
                                 Case VB_LONG_STRING, VB_DOUBLE_STRING
                                     'If the Column is avgprice only...
                                     If pblnIsRoundOff = True Then
-                                        objFInfo(pintSubItemIndex).SetValue(lobjObject, CDbl(lstrValue))
+                                        objFInfo(pintSubItemIndex).SetValue(lobjObject, Convert.ChangeType(CDbl(lstrValue), objFInfo(pintSubItemIndex).FieldType))
                                     Else
                                         'Dialing round only for average price except substring
-                                        objFInfo(pintSubItemIndex).SetValue(lobjObject, CDbl(lstrValue))
+                                        objFInfo(pintSubItemIndex).SetValue(lobjObject, Convert.ChangeType(CDbl(lstrValue), objFInfo(pintSubItemIndex).FieldType))
                                     End If
 
                                 Case Else
@@ -161,7 +161,7 @@ Partial Public Class InheritedVirtualListfast
 
                         Catch ex As Exception
                             Logger.WriteLog(EXCEPTION_IN_SET_DATA_IN_COLUMNS_VB_UNKNOWN & ex.Message)
-                            Logger.WriteLog(ERROR_IN_FIELD_NAME & objFInfo(pintSubItemIndex).Name.ToString & FIELD_TYPE & objFInfo(pintSubItemIndex).FieldType.ToString & FIELD_VALUE & lstrValue)
+                            Logger.WriteLog(ERROR_IN_FIELD_NAME & objFInfoLastrow(pintSubItemIndex).Name.ToString & FIELD_TYPE & objFInfoLastrow(pintSubItemIndex).FieldType.ToString & FIELD_VALUE & lstrValue)
                         End Try
                     End If
                 End If
@@ -461,7 +461,7 @@ Partial Public Class InheritedVirtualListfast
                 If lobjRecordHelper.getRecord(0).Length > 4 Then
                     ' A blank field 4 is replaced by CHECK_CONSTANT_STRING before
                     ' Convert.ToInt32 reads it.
-                    If lobjRecordHelper.getField(0, 4).Trim = VB_SPACE_STRING Then
+                    If lobjRecordHelper.getField(0, 4).Trim.Length = 0 Then
                         lobjRecordHelper.setField(0, 4, CHECK_CONSTANT_STRING)
                     End If
 
@@ -490,6 +490,7 @@ Partial Public Class InheritedVirtualListfast
                 ' rebuilding and sizing the columns paint only once.
                 Me.SuspendLayout()
                 Me.BeginUpdate()
+                Try
                 Me.Items.Clear()
 
                 Call SetDataInColumns(lobjRecordHelper)
@@ -508,8 +509,10 @@ Partial Public Class InheritedVirtualListfast
                                              CInt(CByte(Global.VirtualListSettings.CachedProfile.FONTCOLOR_G)),
                                              CInt(CByte(Global.VirtualListSettings.CachedProfile.FONTCOLOR_B)))
 
+                Finally
                 Me.EndUpdate()
                 Me.ResumeLayout(True)
+                End Try
             End If
 
         Catch ex As Exception

@@ -276,7 +276,6 @@ Partial Public Class InheritedVirtualListfast
                         ' separator.
                         System.Windows.Forms.ToolStripManager.Merge(Me.FindForm.ContextMenuStrip, Me.cmPersistInfo)
                         _ISRightClickOptionVisibleForSaveListviewcolor = True
-                        Me.cmPersistInfo.Items.Add(objTSprf)
                     End If
                 End If
             End If
@@ -314,6 +313,7 @@ Partial Public Class InheritedVirtualListfast
 
             End If
         Catch ex As System.Exception
+            MessageBox.Show(X0043_S_RunTimeEror & ex.Message, MY_TITLE, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -362,6 +362,7 @@ Partial Public Class InheritedVirtualListfast
 
 
         Catch ex As Exception
+            MessageBox.Show(X0043_S_RunTimeEror & ex.Message, MY_TITLE, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -519,17 +520,17 @@ Partial Public Class InheritedVirtualListfast
                                 ' Values are trimmed and have tabs removed, so a cell can never
                                 ' add a column.
                                 desc.Append(Replace(strValue.Trim(), MY_CHAR_VERT_TAB, MY_CHAR_None))
-                                ' On the last row with TotalIncluded set, an empty first kept cell
+                                ' On any row, an empty first kept cell
                                 ' still gets a tab, so the later cells stay in their columns. For
                                 ' cells "" and "5", the row is written as tab, 5, tab; without
                                 ' this line it would be 5, tab.
-                                If Me.TotalIncluded AndAlso index = Me.Items.Count - 1 AndAlso desc.Length = 0 Then
+                                If desc.Length = 0 Then
                                     desc.Append(MY_CHAR_VERT_TAB)
                                     Continue For
                                 End If
                                 ' Every kept cell is followed by MY_CHAR_VERT_TAB, so each row
-                                ' ends with a trailing tab. An empty cell adds no tab while
-                                ' nothing has been written yet.
+                                ' ends with a trailing tab. An empty first cell gets its tab from
+                                ' the check above.
                                 If desc.Length > 0 Then
                                     desc.Append(MY_CHAR_VERT_TAB)
                                 End If
@@ -602,6 +603,7 @@ Partial Public Class InheritedVirtualListfast
 
             For index As Integer = 0 To Me.Items.Count - 1
                 Dim lstViewItem As System.Windows.Forms.ListViewItem = Me.Items(index)
+                Dim blnFirstCell As Boolean = True
                 For i As Integer = 0 To lstViewItem.SubItems.Count - 1
                     If Me.Columns(i).Width > 0 Then
                         If i = 0 AndAlso Me.CheckBoxes AndAlso _ShowStockCode = False Then
@@ -615,12 +617,11 @@ Partial Public Class InheritedVirtualListfast
                         End If
 
 
-                        ' A new line is started only at column 0. When column 0 is skipped for
-                        ' checkboxes, i never equals 0 here, so checked rows are joined by tabs. A
-                        ' checked row after index 0 starts with a new line even if it is the first
-                        ' row written.
-                        If index > 0 AndAlso i = 0 Then
-                            desc.Append(MY_CHAR_NEW_LINE)
+                        ' A new line is started at the first kept cell of each checked row, unless
+                        ' nothing has been written yet.
+                        If blnFirstCell Then
+                            blnFirstCell = False
+                            If desc.Length > 0 Then desc.Append(MY_CHAR_NEW_LINE)
                         Else
                             If desc.Length > 0 Then desc.Append(MY_CHAR_VERT_TAB)
                         End If

@@ -95,14 +95,13 @@ Partial Public Class InheritedVirtualListfast
                     sbSetOrderSB.Append(m_sContractDetails) 'CTCI    >> Contract Details Data 
 
                     Dim nExchangeSegmentID As Integer = m_UtilityEMS.GetExchangeId(lsExchange)
-                    ' The SQL helper is used whenever it is present. It gets the raw exchange text
-                    ' converted with CType, and a non-numeric exchange text throws here. That
-                    ' exception is caught below, and the whole call then returns an empty string.
+                    ' The SQL helper is used whenever it is present. It gets the mapped exchange
+                    ' segment id, as the other helper does.
                     If UtilityScriptSql IsNot Nothing Then
                         If lsInstrument = MKT_EGR Then
-                            Me.SecurityInfo = CType(UtilityScriptSql.GetScript(CType(lsExchange, Integer), MKT_EGR_VALUE, lsSymbol, lsExpiryDate), SecurityBase)
+                            Me.SecurityInfo = CType(UtilityScriptSql.GetScript(nExchangeSegmentID, MKT_EGR_VALUE, lsSymbol, lsExpiryDate), SecurityBase)
                         Else
-                            Me.SecurityInfo = CType(UtilityScriptSql.GetScript(CType(lsExchange, Integer), MKT_EQUITY_VALUE, lsSymbol, lsExpiryDate), SecurityBase)
+                            Me.SecurityInfo = CType(UtilityScriptSql.GetScript(nExchangeSegmentID, MKT_EQUITY_VALUE, lsSymbol, lsExpiryDate), SecurityBase)
                         End If
                     Else
                         If lsInstrument = MKT_EGR Then
@@ -373,9 +372,8 @@ Partial Public Class InheritedVirtualListfast
                     Dim nSegmentIDBasedOnInstrument As Integer = UtilitiesHelper.UtilityEMS.GetSegmentIDBasedonInstrument(lsScripName, MKT_CPS, lsExchange)
                     Dim lnExpiryDateL As Int64
                     If (Not UtilityScriptSql Is Nothing) Then
-                        ' As in the cash layout, the SQL helper gets the raw exchange text through
-                        ' CInt, while the other helper gets the mapped segment id.
-                        lnExpiryDateL = UtilityScriptSql.GetLongExpiryDateForScript(CInt(lsExchange), lsExpiryDate, nInstrumentID)
+                        ' Both helpers get the mapped segment id.
+                        lnExpiryDateL = UtilityScriptSql.GetLongExpiryDateForScript(nExchangeSegmentID, lsExpiryDate, nInstrumentID)
                     Else
                         lnExpiryDateL = UtilityScript.GetLongExpiryDateForScript(nExchangeSegmentID, lsExpiryDate, nInstrumentID)
                     End If
@@ -395,6 +393,8 @@ Partial Public Class InheritedVirtualListfast
 
                     If ((nExchangeSegmentID = EX_DGCX_VALUE) AndAlso (nInstrumentID = MKT_COMMODITIES_VALUE)) Then
                         m_sCommodityCtci = CTCI_TOK
+                    Else
+                        m_sCommodityCtci = cEMPTY
                     End If
 
                     If Me.ContractInfo IsNot Nothing Then
@@ -510,7 +510,7 @@ Partial Public Class InheritedVirtualListfast
                         sbSetOrderSB.Append(cEmptyDlmt)
 
                         'in case we have not entered any protection percnetage while placing the order, we check for security level default protection
-                        If (lsExchange = EX_ZALVITRO_VALUE AndAlso (lsInstrname = MKT_DERIVATIVE_VALUE OrElse lsInstrname = MKT_CURRENCY_VALUE) AndAlso lsOrderType = ORDER_TYPE_MKT_VALUE) Then
+                        If (nExchangeSegmentID = EX_ZALVITRO_VALUE AndAlso (nInstrumentID = MKT_DERIVATIVE_VALUE OrElse nInstrumentID = MKT_CURRENCY_VALUE) AndAlso lsOrderType = ORDER_TYPE_MKT_VALUE) Then
                             If (ContractInfo.IsDefaultOrdSettings AndAlso IsNumeric(ContractInfo.defaultProtPer) AndAlso CDbl(ContractInfo.defaultProtPer) > 0) Then
                                 sbSetOrderSB.Append(CDbl(ContractInfo.defaultProtPer) * 100000000)
                             ElseIf (DefaultProtectionPercentage > 0) Then
@@ -594,7 +594,7 @@ Partial Public Class InheritedVirtualListfast
                         ' ZALVITRO writes SNA_SLB for SLB rows and SNA for all other ZALVITRO rows. Other
                         ' exchanges write the entering user id.
                         If (nExchangeSegmentID = EX_ZALVITRO_VALUE) Then
-                            If lsInstrname <> MKT_SLB_VALUE Then
+                            If nInstrumentID <> MKT_SLB_VALUE Then
                                 sbSetOrderSB.Append(SNA)
                             Else
                                 sbSetOrderSB.Append(SNA_SLB)
@@ -638,7 +638,7 @@ Partial Public Class InheritedVirtualListfast
                 ' This counts only rows that got past both skips, so only the first written row
                 ' carries the index prefix.
                 nTotalSubOrder = nTotalSubOrder + 1
-                ' The closing cGenToken is appended only when the last index of the window is
+                ' The closing cGenToken is appended when the last index of the window is
                 ' reached on a ticked row.
                 If lnOrderIndex = (ItemCount + DefBulkOrdCount) Then
                     sbSetOrderSB.Append(cGenToken) ' Token used to define the end of overall Trade Instruction   
@@ -656,8 +656,11 @@ Partial Public Class InheritedVirtualListfast
             Cursor = Cursors.Default
         End Try
         ' This is reached when the loop ends without returning, for example when the window's last
-        ' row is unticked or skipped. The text built for earlier rows is not returned.
-        Return String.Empty
+        ' row is unticked or skipped. The text built for earlier rows is returned with the closing token.
+        If sbSetOrderSB.Length > 0 Then
+            sbSetOrderSB.Append(cGenToken) ' Token used to define the end of overall Trade Instruction
+        End If
+        Return sbSetOrderSB.ToString()
     End Function
 
     ''' <summary>

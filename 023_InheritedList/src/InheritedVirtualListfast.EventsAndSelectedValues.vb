@@ -258,6 +258,7 @@ Partial Public Class InheritedVirtualListfast
     ''' form's menu has items.
     ''' </summary>
     Protected Overrides Sub OnParentChanged(ByVal e As System.EventArgs)
+        MyBase.OnParentChanged(e)
         If Me.FindForm IsNot Nothing Then
             If Me.ContextMenu IsNot Nothing Then
                 If Me.FindForm.ContextMenu IsNot Nothing AndAlso Me.FindForm.ContextMenu.MenuItems.Count > 0 Then

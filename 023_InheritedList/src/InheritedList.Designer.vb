@@ -18,6 +18,9 @@ Partial Class InheritedList
             If (Not (components) Is Nothing) Then
                 components.Dispose()
             End If
+            If (Not (cmPersistInfo) Is Nothing) Then
+                cmPersistInfo.Dispose()
+            End If
         End If
         GC.SuppressFinalize(Me)
         MyBase.Dispose(disposing)

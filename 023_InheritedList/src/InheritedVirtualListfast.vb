@@ -58,6 +58,9 @@ Partial Public Class InheritedVirtualListfast
             If Not (components Is Nothing) Then
                 components.Dispose()
             End If
+            If Not (cmPersistInfo Is Nothing) Then
+                cmPersistInfo.Dispose()
+            End If
         End If
         GC.SuppressFinalize(Me)
         ' Called last so the base list view releases its own resources after the components

@@ -214,15 +214,15 @@ Namespace LocalDb
                     lstrFormatString = lstrFormatString & ScreensConstants.DisplayColumnNamesConstants.leftAlignment
                 End If
 
-                ' SCREEN_OPTION_CENTER gives 0, SCREEN_OPTION_YES gives 2 and SCREEN_OPTION_NO
-                ' gives 1. Any other character leaves the value at 0, since this runs only from
-                ' the constructor.
+                ' SCREEN_OPTION_CENTER and SCREEN_OPTION_YES give 0 and SCREEN_OPTION_NO gives 2,
+                ' matching the format string. Any other character leaves the value at 0, since
+                ' this runs only from the constructor.
                 If lstrTypeString.Substring(ScreensConstants.SFTypePosition.ALIGNMENT_POSITION, 1) = Constants.General.SCREEN_OPTION_CENTER Then
                     mintAlignment = 0
                 ElseIf lstrTypeString.Substring(ScreensConstants.SFTypePosition.ALIGNMENT_POSITION, 1) = Constants.General.SCREEN_OPTION_YES Then
-                    mintAlignment = 2
+                    mintAlignment = 0
                 ElseIf lstrTypeString.Substring(ScreensConstants.SFTypePosition.ALIGNMENT_POSITION, 1) = Constants.General.SCREEN_OPTION_NO Then
-                    mintAlignment = 1
+                    mintAlignment = 2
                 End If
 
                 ' FormatInfo is the visibility code, the flag's alignment code, the data-type
@@ -559,13 +559,13 @@ Namespace LocalDb
                                         lstrFunctionType = lstrFunctionType.Replace(COLUMN_SPECIFIER, EMPTYSTRING)
                                     End If
                                     If lstrFunctionType.Trim.ToUpper = ScreensConstants.DefaultFunctions.SUM Or lstrFunctionType.Trim.ToUpper = ScreensConstants.DefaultFunctions.AVERAGE Or lstrFunctionType.Trim.ToUpper = ScreensConstants.DefaultFunctions.COUNT Or lstrFunctionType.Trim.ToUpper = ScreensConstants.DefaultFunctions.MAX Or lstrFunctionType.Trim.ToUpper = ScreensConstants.DefaultFunctions.MIN Then
-                                        ' One counter serves all AVERAGE columns. It rises once
-                                        ' per AVERAGE cell in any column and becomes the divisor
+                                        ' Each AVERAGE column keeps its own counter. It rises once
+                                        ' per cell in that column and becomes the divisor
                                         ' in the totals row. With one AVERAGE column over rows 10,
                                         ' 20, 30 and 40, the slot sums to 100, the counter reaches
                                         ' 4 and the total shows 25.
                                         If lstrFunctionType = ScreensConstants.DefaultFunctions.AVERAGE Then
-                                            larrFieldCount(lintIndex) = 1
+                                            larrFieldCount(lintIndex) += 1
                                             lintSumScreenFieldCount += 1
                                         End If
                                         ldblSumFieldValue = LocalDbUtility.GetFormattedValue(lobjRecordReader.Item(lintIndex), lobjScreenField.DataType, lobjScreenField.Precision, lobjScreenField.Field3)
@@ -616,12 +616,12 @@ Namespace LocalDb
                             End If
 
                             ' A column whose running value is 0, or was never filled, prints
-                            ' blank. AVERAGE columns print the sum divided by the shared counter.
+                            ' blank. AVERAGE columns print the sum divided by their own counter.
                             ' SUM, COUNT, MIN and MAX print the stored value as is.
                             If CDbl(larrFieldSumValue(lintRScrFieldCount)) = 0 Then
                                 lstrRecordData = lstrRecordData & EMPTYSTRING
                             ElseIf larrFieldCount(lintRScrFieldCount) <> 0 Then
-                                lstrRecordData = lstrRecordData & CStr(Convert.ToDouble(CDbl(larrFieldSumValue(lintRScrFieldCount)) / lintSumScreenFieldCount))
+                                lstrRecordData = lstrRecordData & CStr(Convert.ToDouble(CDbl(larrFieldSumValue(lintRScrFieldCount)) / larrFieldCount(lintRScrFieldCount)))
                             Else
                                 lstrRecordData = lstrRecordData & larrFieldSumValue(lintRScrFieldCount)
                             End If
@@ -913,19 +913,17 @@ Namespace LocalDb
                 lobjCommand = mobjUserScreenFieldConn.CreateCommand()
                 mobjUserScreenFieldConn.BeginTransaction()
 
-                ' The delete matches on screen id alone and is committed before the inserts start,
-                ' so a rollback below undoes only the inserts.
+                ' The delete matches on screen id alone and shares one transaction with the
+                ' inserts, so a rollback below undoes both.
                 lobjCommand.CommandText = LocalDbQueryBuilder.DELETE_PHRASE & Constants.General.TABLE_USER_SCREEN_FIELDS & _
                     LocalDbQueryBuilder.WHERE_PHRASE & Constants.UserScreenFieldBean.f_ScrId & EQUAL & msngScreenId
                 lobjCommand.ExecuteNonQuery()
-
-                lobjCommand.Transaction.Commit()
 
                 ' A DBNull result becomes 0. If the lookup throws, the value stays Nothing, and
                 ' Nothing + 1 gives 1, so ids then start at 1.
                 lintMaxSFId = Nothing
                 Try
-                    lstrSql = LocalDbQueryBuilder.SELECT_PHRASE & Constants.UserScreenFieldBean.f_Id & _
+                    lstrSql = LocalDbQueryBuilder.SELECT_PHRASE & "MAX(" & Constants.UserScreenFieldBean.f_Id & ")" & _
                         LocalDbQueryBuilder.FROM_PHRASE & Constants.General.TABLE_USER_SCREEN_FIELDS
                     lobjCommand = mobjUserScreenFieldConn.CreateCommand()
                     lobjCommand.CommandText = lstrSql
@@ -936,7 +934,6 @@ Namespace LocalDb
 
                 End Try
 
-                mobjUserScreenFieldConn.BeginTransaction()
                 ' Every record, old or new, gets the next id in turn, so ids are renumbered on
                 ' each save. Records with a blank id need at least 15 fields, since index 14 is
                 ' written.
@@ -1298,7 +1295,7 @@ Namespace LocalDb
             Dim lobjCommand As SQLiteCommand = Nothing
 
             Try
-                lstrSql = LocalDbQueryBuilder.SELECT_PHRASE & Constants.UserScreenFieldBean.f_Id & _
+                lstrSql = LocalDbQueryBuilder.SELECT_PHRASE & "MAX(" & Constants.UserScreenFieldBean.f_Id & ")" & _
                     LocalDbQueryBuilder.FROM_PHRASE & Constants.General.TABLE_USER_SCREEN_FIELDS
                 lobjCommand = mobjUserScreenFieldConn.CreateCommand()
                 lobjCommand.CommandText = lstrSql

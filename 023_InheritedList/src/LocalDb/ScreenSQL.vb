@@ -1056,7 +1056,7 @@ Namespace LocalDb
                         ' Field3 is the format argument passed to GetFormattedValue. It is set on
                         ' the shared ScreenField objects in mcolUserScreenFields, so the change
                         ' holds for later rows and later calls until the layout is reloaded.
-                        If CStr(drSqlInfo.Item(intExpiryDateIndex)) <> SGT_FUTURES_VALUE Then
+                        If IsDBNull(drSqlInfo.Item(intExpiryDateIndex)) OrElse CStr(drSqlInfo.Item(intExpiryDateIndex)) <> SGT_FUTURES_VALUE Then
                             For j = 0 To cols
                                 If Not intSequence Is Nothing AndAlso intSequence.Contains(j) Then
                                     field = CType(mcolUserScreenFields.Item(j), ScreenField)
@@ -1136,7 +1136,7 @@ Namespace LocalDb
                                             ' the sum but not counted. Example: 10, 0 and 20 sum
                                             ' to 30 over a count of 2.
                                             If (strFunctionType = s.싯싲() OrElse field.Name.Trim.ToUpper() = s.싯싢()) Then
-                                                arrInts(j) = j
+                                                arrInts(j) = 1
                                                 If dblNumber <> 0 Then
                                                     arrCount(j) += 1
                                                 End If
@@ -1621,7 +1621,7 @@ Namespace LocalDb
                                     ' of 15 becomes 0.15.
                                     strReturn = CStr((CType(strReturn, Double)) / cnt2)
                                 End If
-                            ElseIf (intMktId = MKT_EQUITY_VALUE AndAlso
+                            ElseIf (intMktId = MKT_EQUITY_VALUE OrElse
                                     intMktId = MKT_DERIVATIVE_VALUE) Then
                                 strReturn = CStr((CType(dblValue, Double)) / cnt1)
                             End If
@@ -2018,8 +2018,8 @@ Namespace LocalDb
 
         ''' <summary>
         ''' Replaces the user's rows for this screen with the edited records. Record 0 is the
-        ''' header, and records 1 to the count are inserted in order. Errors are swallowed without
-        ''' logging, so rows inserted before a failure remain. It does not set
+        ''' header, and records 1 to the count are inserted in order. Errors are logged and all
+        ''' changes are rolled back, so the previous rows remain. It does not set
         ''' mblnColumnsSettings_Changed; call ColumnSettingChanged so ProcessHeaderData reloads.
         ''' </summary>
         Public Sub SetPreEditUserScreenFields(ByVal pstrUSFRecords As String)
@@ -2032,6 +2032,7 @@ Namespace LocalDb
             Dim strQuery As String
 
             Dim cmd As SqlCommand = Nothing
+            Dim trn As SqlTransaction = Nothing
 
             Try
                 objRecordHelper = New RecordHelper(pstrUSFRecords)
@@ -2042,6 +2043,8 @@ Namespace LocalDb
                 End If
 
                 cmd = mobjUserScreenFieldConn.CreateCommand()
+                trn = mobjUserScreenFieldConn.BeginTransaction()
+                cmd.Transaction = trn
 
                 ' Runs a statement scoped to this screen and user before the inserts.
                 cmd.CommandText = s.싯쌇() & General.TABLE_USER_SCREEN_FIELDS & s.싯시() & UserScreenFieldBean.f_ScrId _
@@ -2054,6 +2057,7 @@ Namespace LocalDb
                 Try
                     selectStmt = s.싯싆() & UserScreenFieldBean.f_Id & s.싯싉() & General.TABLE_USER_SCREEN_FIELDS
                     cmd = mobjUserScreenFieldConn.CreateCommand()
+                    cmd.Transaction = trn
                     cmd.CommandText = selectStmt
                     usfId = cmd.ExecuteScalar()
 
@@ -2094,11 +2098,16 @@ Namespace LocalDb
                     cmd.ExecuteNonQuery()
 
                 Next
+                trn.Commit()
                 If Not cmd Is Nothing Then
                 End If
 
 
             Catch exc As Exception
+                Logger.WriteLog(exc.Message)
+                If trn IsNot Nothing AndAlso trn.Connection IsNot Nothing Then
+                    trn.Rollback()
+                End If
                 If Not cmd Is Nothing Then
                 End If
             End Try

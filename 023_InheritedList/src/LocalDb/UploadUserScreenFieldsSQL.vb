@@ -246,7 +246,8 @@ Public Class UploadUserScreenFieldsSQL
 
     ''' <summary>
     ''' Builds the row count, then for each row a line break followed by its fields with a separator
-    ''' between them. On any failure the reader is closed and an empty string is returned.
+    ''' between them. On any failure the reader is closed, the error is reported through
+    ''' DisplayMessage and an empty string is returned.
     ''' </summary>
     Private Function FetchUploadScreenTableSelectQueryString(ByVal plngUserId As Long) As String
         Dim oRs As System.Data.Odbc.OdbcDataReader = Nothing
@@ -284,6 +285,7 @@ Public Class UploadUserScreenFieldsSQL
                 oRs.Close()
                 oRs = Nothing
             End If
+            RaiseEvent DisplayMessage(ex.Message)
             FetchUploadScreenTableSelectQueryString = ""
         End Try
     End Function

@@ -9,7 +9,7 @@ Public Class ActionMasterCollection
     End Sub
 
     Public Sub Remove(ByVal pintKey As Integer)
-        If List.Contains(pintKey) Then List.Remove(pintKey)
+        If Me(pintKey) IsNot Nothing Then List.Remove(Me(pintKey))
     End Sub
 
     ''' <summary>

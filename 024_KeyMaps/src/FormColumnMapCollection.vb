@@ -7,7 +7,7 @@ Public Class FormColumnMapCollection
     Public Function Add(ByVal pobjFormColumnMap As FormColumnMap) As Boolean
 
         If Not List.Contains(pobjFormColumnMap) Then
-            Return (List.Add(pobjFormColumnMap) <> 0)
+            Return (List.Add(pobjFormColumnMap) >= 0)
         Else
             Return False
         End If
@@ -64,11 +64,12 @@ Public Class FormColumnMapCollection
 
     Default Public ReadOnly Property GetValues(ByVal pintFormID As Integer) As FormColumnMap
         Get
-            If List.Contains(pintFormID) Then
-                Return List.Item(pintFormID)
-            Else
-                Return Nothing
-            End If
+            For Each mobjFormColumnMap As FormColumnMap In List
+                If mobjFormColumnMap.FormId = pintFormID Then
+                    Return mobjFormColumnMap
+                End If
+            Next
+            Return Nothing
         End Get
 
     End Property

@@ -143,7 +143,7 @@ Public Class FormKeyMapping
                 If pintFormID > 0 Then
 
                     If mstrFormKeySettingsJoinWhere.Length > 0 Then
-                        mstrFormKeySettingsJoinWhere &= MyEnums.ColumnName.IsModifiable.GetDescription() & pintFormID
+                        mstrFormKeySettingsJoinWhere &= MyEnums.ColumnName.FormId.GetAnd & " = " & pintFormID
                     Else
                         mstrFormKeySettingsJoinWhere = MyEnums.ColumnName.FormId.GetWhere & pintFormID
                     End If
@@ -226,7 +226,7 @@ Public Class FormKeyMapping
                 Dim mobjSQLiteCmd As SQLiteCommand = pobjConnection.CreateCommand
                 strQuery = MyEnums.Tables.KeySettings.GetSelectQuery() & MyEnums.ColumnName.MenuId.GetWhere & pintMenuID
 
-                If Not pblnShowAll Then strQuery &= MyEnums.ColumnName.Show.GetWhere & pblnShowAll & MyEnums.ColumnName.KeyData.GetAnd
+                If Not pblnShowAll Then strQuery &= MyEnums.ColumnName.Show.GetAnd & " = " & pblnShowAll & MyEnums.ColumnName.KeyData.GetAnd
                 mobjSQLiteCmd.CommandText = strQuery
                 mobjSQLiteReader = mobjSQLiteCmd.ExecuteReader()
 

@@ -7,7 +7,7 @@ Public Class FormKeyMappingCollection
     Public Function Add(ByVal pobjFormKeyMapping As FormKeyMapping) As Boolean
 
         If Not List.Contains(pobjFormKeyMapping) Then
-            Return (List.Add(pobjFormKeyMapping) <> 0)
+            Return (List.Add(pobjFormKeyMapping) >= 0)
         Else
             Return False
         End If

@@ -126,6 +126,7 @@ Public Class frmFormMaster
     Private Sub btnRemove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRemove.Click
         Dim ObjFormKeyMapping As FormKeyMapping
         ObjFormKeyMapping = CType(lstFormKeyMapping.SelectedItem, FormKeyMapping)
+        If ObjFormKeyMapping Is Nothing Then Exit Sub
         ' An empty KeyCode with KeyData 0 is how an unassigned shortcut is stored. It is saved at
         ' once.
         ObjFormKeyMapping.KeyCode = Constants.FormMasterConstants.STRING_EMPTY
@@ -147,6 +148,7 @@ Public Class frmFormMaster
             pstrKeyCode = Me.txtNewShortcutKey.Text.Trim()
             pintKeyCode = CType(Me.txtNewShortcutKey.Tag, Integer)
             ObjFormKeyMapping = CType(Me.lstFormKeyMapping.SelectedItem, FormKeyMapping)
+            If ObjFormKeyMapping Is Nothing Then Exit Sub
 
             ' The duplicate test covers only other actions of the same form and compares text
             ' without regard to case. The same keys on another form are allowed.

@@ -146,7 +146,7 @@ Public Class frmListShortCutKeys
                         Dim strAction As String = CStr(objReader.Item("ACTIONDESC"))
                         strAction = strAction.Trim()
 
-                        Dim strKey As String = CStr(objReader.Item("KeyChar"))
+                        Dim strKey As String = CStr(IIf(objReader.Item("KeyChar") Is System.DBNull.Value, "", objReader.Item("KeyChar")))
                         ' Shortens the modifier name, so "Control+F2" is shown as "Ctrl+F2".
                         strKey = strKey.Replace("Control", "Ctrl")
 
@@ -162,11 +162,15 @@ Public Class frmListShortCutKeys
             Catch objException As Exception
                 MyMessage.Show(objException.Message.ToString, "", enumErrLogLevel.Error, CustomDialogIcons.Warning)
             Finally
-                While objReader.Read()
-                End While ' Loop
+                If objReader IsNot Nothing Then
+                    While objReader.Read()
+                    End While ' Loop
+                    objReader.Close()
+                End If
                 objCommand = Nothing
-                objReader.Close()
                 objReader = Nothing
+                _db.Close()
+                _db = Nothing
             End Try
         End If
     End Sub
@@ -274,7 +278,7 @@ Public Class frmListShortCutKeys
                         MyMessage.Show(objException.Message.ToString(), "", enumErrLogLevel.Error, CustomDialogIcons.Warning)
                     Finally
                         objCommand = Nothing
-                        objReader.Close()
+                        If objReader IsNot Nothing Then objReader.Close()
                         objReader = Nothing
                         ' Closed and cleared so the next segment, and BindUserSpecificKey, can
                         ' open their own database into the same field.
@@ -341,13 +345,18 @@ Public Class frmListShortCutKeys
                                 Next
 
                             End While ' Loop
+                            For Each row As ListViewItem In ctlInheritedList.Items
+                                If row.Tag IsNot Nothing AndAlso row.SubItems.Count < 3 + i Then
+                                    row.SubItems.Add("")
+                                End If
+                            Next
                         End If
 
                     Catch objException As Exception
                         MyMessage.Show(objException.Message.ToString(), "", enumErrLogLevel.Error, CustomDialogIcons.Warning)
                     Finally
                         objCommand = Nothing
-                        objReader.Close()
+                        If objReader IsNot Nothing Then objReader.Close()
                         objReader = Nothing
                         _db.Close()
                         _db = Nothing
@@ -425,7 +434,7 @@ Public Class frmListShortCutKeys
                 MyMessage.Show(objException.Message.ToString, "", enumErrLogLevel.Error, CustomDialogIcons.Warning)
             Finally
                 objCommand = Nothing
-                objReader.Close()
+                If objReader IsNot Nothing Then objReader.Close()
                 objReader = Nothing
                 _db.Close()
                 _db = Nothing

@@ -185,6 +185,7 @@ Public Class AutoQuoteOrder
         Catch ex As Exception
             Logger.WriteLog(cFC_KILL_ALL_STARATEGY & ex.Message)
             Logger.WriteLog(cFC_STACK_TRACE & ex.StackTrace)
+            Throw
         Finally
             If objCommand IsNot Nothing Then
                 objCommand = Nothing
@@ -248,6 +249,7 @@ Public Class AutoQuoteOrder
         Catch ex As Exception
             Logger.WriteLog(cFC_KILL_ALL_STARATEGY & ex.Message)
             Logger.WriteLog(cFC_STACK_TRACE & ex.StackTrace)
+            Throw
         Finally
             If objReader IsNot Nothing Then
                 objReader.Close()
@@ -279,7 +281,9 @@ Public Class AutoQuoteOrder
                     strColumnValues = GetAutoQuoteTransactionTableData(pobjConnection, plngUserIdForConnection, pobjStrategyDetails, False, 0)
                     strQuery = LocalDbUtilitySQL.GetUpdateQuery(sqcTRANSACTION_TABLE, strColumnNames, strColumnValues, _
                                                     0, strColumnNames.Length - 1, False)
-                    LocalDbUtilitySQL.ExecuteUpdateQuery(pobjConnection, strQuery, objCommand)
+                    If Not LocalDbUtilitySQL.ExecuteUpdateQuery(pobjConnection, strQuery, objCommand) Then
+                        pstrErrorMessage = "Error while saving to auto quote transaction tables."
+                    End If
                 End If
 
 

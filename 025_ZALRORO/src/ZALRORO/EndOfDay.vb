@@ -98,7 +98,7 @@ Public Class EndOfDay
         Dim aryColumns(2) As String
         Dim strQuery As String
         aryColumns(1) = "Action Int NOT NULL"
-        aryColumns(2) = "Date char(4) NOT NULL"
+        aryColumns(2) = "Date char(8) NOT NULL"
 
         Try
             strQuery = LocalDbUtilitySQL.GetCreateQuery(TABLE_END_OF_DAY, aryColumns, NUMBER_OF_COLUMNS)
@@ -205,13 +205,14 @@ lErrorHandler:
             End With
         Catch ex As Exception
             mstrErrorMessage = mstrErrorMessage & ERROR_GETTING_ACTION_DONE_EOD & ex.Message
+            ActionDone = True
         Finally
             objSQLBuf = Nothing
         End Try
 
-        ' The flag is True only when the count came back zero, so this inversion makes the
-        ' function return True when at least one row exists for this action and date, meaning the
-        ' step already ran.
+        ' The flag is True when the count came back zero or the query failed, so this inversion
+        ' makes the function return True only when at least one row exists for this action and
+        ' date, meaning the step already ran.
         ActionDone = Not ActionDone
     End Function
 
@@ -264,39 +265,39 @@ lErrorHandler:
             ' Deletes only rows that compare below today's formatted date as strings, so today's
             ' rows remain. Each delete has its own Try, so one failing table does not stop the
             ' others and errors are discarded.
-            pobjCommand.CommandText = "DELETE FROM TBL_ORDER WHERE datumx | | tid < '" & pstrToday & _
+            pobjCommand.CommandText = "DELETE FROM TBL_ORDER WHERE datumx + tid < '" & pstrToday & _
                         "'"
             pobjCommand.ExecuteNonQuery()
         Catch ex As Exception
         End Try
         Try
-            pobjCommand.CommandText = "DELETE FROM TBL_TRADE WHERE datumx | | tid < '" & pstrToday & _
-                        "'"
-            pobjCommand.ExecuteNonQuery()
-        Catch ex As Exception
-        End Try
-
-        Try
-            pobjCommand.CommandText = "DELETE FROM TBL_ORDER_TRADE_MESSAGE WHERE datumx | | tid < '" & pstrToday & _
-                        "'"
-            pobjCommand.ExecuteNonQuery()
-        Catch ex As Exception
-        End Try
-        Try
-            pobjCommand.CommandText = "DELETE FROM TBL_BROADCAST_MSG WHERE datumx | | tid < '" & pstrToday & _
-                        "'"
-            pobjCommand.ExecuteNonQuery()
-        Catch ex As Exception
-        End Try
-        Try
-            pobjCommand.CommandText = "DELETE FROM TBL_MARGIN_POSITION WHERE datumx | | tid < '" & pstrToday & _
+            pobjCommand.CommandText = "DELETE FROM TBL_TRADE WHERE datumx + tid < '" & pstrToday & _
                         "'"
             pobjCommand.ExecuteNonQuery()
         Catch ex As Exception
         End Try
 
         Try
-            pobjCommand.CommandText = "DELETE FROM TBL_USER_DEPOSIT WHERE datumx | | tid < '" & pstrToday & _
+            pobjCommand.CommandText = "DELETE FROM TBL_ORDER_TRADE_MESSAGE WHERE datumx + tid < '" & pstrToday & _
+                        "'"
+            pobjCommand.ExecuteNonQuery()
+        Catch ex As Exception
+        End Try
+        Try
+            pobjCommand.CommandText = "DELETE FROM TBL_BROADCAST_MSG WHERE datumx + tid < '" & pstrToday & _
+                        "'"
+            pobjCommand.ExecuteNonQuery()
+        Catch ex As Exception
+        End Try
+        Try
+            pobjCommand.CommandText = "DELETE FROM TBL_MARGIN_POSITION WHERE datumx + tid < '" & pstrToday & _
+                        "'"
+            pobjCommand.ExecuteNonQuery()
+        Catch ex As Exception
+        End Try
+
+        Try
+            pobjCommand.CommandText = "DELETE FROM TBL_USER_DEPOSIT WHERE datumx + tid < '" & pstrToday & _
                         "'"
             pobjCommand.ExecuteNonQuery()
         Catch ex As Exception
@@ -320,9 +321,6 @@ lErrorHandler:
             While Not blnEndOfDeltaFeed
                 Try
                     strDownLoad = mobjGetDataForStocks.GetDataFromServer(RmsConstants.URL_DOWNLOAD_START_OF_DAY_POSITIONS, arySearchColumns, aryColumnValues, False, Nothing)
-                    ' The retry budget resets after every successful call, so only RETRY_COUNT
-                    ' consecutive failures end the loop.
-                    lCounter = RETRY_COUNT
                     ' Tick differences are in 100-nanosecond units.
                     Console.WriteLine("Time taken to get reply from server : " & Date.Now.Ticks - lngTime)
                     lngTime = Date.Now.Ticks
@@ -332,6 +330,9 @@ lErrorHandler:
                     ' same request again.
                     If objRecordHelper.getField(0, 0).Equals(EMPTY) Then
                         objStartOfDayPositions.SetStartOfDayPositions(pobjConnection, mlngUserId, strDownLoad)
+                        ' The retry budget resets after every stored reply, so only RETRY_COUNT
+                        ' consecutive failures end the loop.
+                        lCounter = RETRY_COUNT
                         Console.WriteLine("Time taken for setting start of day positions : " & Date.Now.Ticks - lngTime)
                         DownloadStartOfDayPositions = True
                         ' Paging ends when batching is off (size 0) or the reply reports fewer
@@ -345,6 +346,11 @@ lErrorHandler:
                             ' The next request starts after the last id stored by this batch; the
                             ' first request sends EMPTY so the server starts from the beginning.
                             aryColumnValues(0) = objStartOfDayPositions.SDId
+                        End If
+                    Else
+                        lCounter = lCounter - 1
+                        If lCounter <= 0 Then
+                            blnEndOfDeltaFeed = True
                         End If
                     End If
                 Catch ex As Exception
@@ -382,12 +388,12 @@ lErrorHandler:
             While Not blnEndOfDeltaFeed
                 Try
                     strDownLoad = mobjGetDataForStocks.GetDataFromServer(UserConstants.URL_DELTA_DOWNLOAD_USER_DEPOSITS, arySearchColumns, aryColumnValues, False, Nothing)
-                    lCounter = RETRY_COUNT
                     Console.WriteLine("Time taken to get reply from server : " & Date.Now.Ticks - lngTime)
                     lngTime = Date.Now.Ticks
                     Dim objRecordHelper As New RecordSplitter.RecordHelper(strDownLoad)
                     If objRecordHelper.getField(0, 0).Equals(EMPTY) Then
                         objUserDeposit.SetUserDeposit(pobjConnection, mlngUserId, strDownLoad, DONT_OVERWRITE)
+                        lCounter = RETRY_COUNT
                         Console.WriteLine("Time taken for setting start of day positions : " & Date.Now.Ticks - lngTime)
                         DownloadUserDeposits = True
                         If DELTA_BATCH_SIZE = 0 _
@@ -398,6 +404,11 @@ lErrorHandler:
                             ' Continues from the last deposit sequence id written by
                             ' SetUserDeposit.
                             aryColumnValues(0) = objUserDeposit.UDSequenceId
+                        End If
+                    Else
+                        lCounter = lCounter - 1
+                        If lCounter <= 0 Then
+                            blnEndOfDeltaFeed = True
                         End If
                     End If
                 Catch ex As Exception
@@ -431,12 +442,12 @@ lErrorHandler:
             While Not blnEndOfDeltaFeed
                 Try
                     strDownLoad = mobjGetDataForStocks.GetDataFromServer(RmsConstants.URL_DELTA_DOWNLOAD_MARGIN_POSITIONS, arySearchColumns, aryColumnValues, False, Nothing)
-                    lCounter = RETRY_COUNT
                     Console.WriteLine("Time taken to get reply from server : " & Date.Now.Ticks - lngTime)
                     lngTime = Date.Now.Ticks
                     Dim objRecordHelper As New RecordSplitter.RecordHelper(strDownLoad)
                     If objRecordHelper.getField(0, 0).Equals(EMPTY) Then
                         objMarginPosition.SetMarginPosition(pobjConnection, mlngUserId, strDownLoad, DONT_OVERWRITE)
+                        lCounter = RETRY_COUNT
                         Console.WriteLine("Time taken for setting start of day positions : " & Date.Now.Ticks - lngTime)
                         DownloadMarginPositions = True
                         If DELTA_BATCH_SIZE = 0 _
@@ -447,6 +458,11 @@ lErrorHandler:
                             ' Continues from the last margin position sequence id written by
                             ' SetMarginPosition.
                             aryColumnValues(0) = objMarginPosition.MPSequenceId
+                        End If
+                    Else
+                        lCounter = lCounter - 1
+                        If lCounter <= 0 Then
+                            blnEndOfDeltaFeed = True
                         End If
                     End If
                 Catch ex As Exception

@@ -160,7 +160,7 @@ Public Class FormulaLocal
                 strFieldValue(6) = lobjFormulaData.CreatedBy
                 strFieldValue(7) = LocalDbUtilitySQL.GetSQLDateValue(DateTime.Now)
                 strFieldValue(2) = LocalDbUtilitySQL.GetSQLStringValue(lobjFormulaData.BackOfficeId)
-                ' New rows start at row state 1, so GetMaxId counts them.
+                ' New rows start at row state 1.
                 strFieldValue(8) = 1
 
                 strIneertQuery = LocalDbUtilitySQL.GetInsertQuery(Constants.Formula.TABLE_Name, strFieldName, strFieldValue, 8, True)
@@ -299,17 +299,18 @@ Public Class FormulaLocal
 
         Dim lstrSelectQuery As String
         Dim lobjsqliteCommand As SQLite.SQLiteCommand
+        Dim lobjDataReader As SQLite.SQLiteDataReader = Nothing
 
         Try
             lobjsqliteCommand = pobjConnection.CreateCommand
 
             ' An empty table makes MAX return NULL, and converting DBNull to Integer throws, so
-            ' the Catch returns 0 and the first new formula gets id 1. Rows with a row state of 0
-            ' or less are left out of the maximum.
-            lstrSelectQuery = "SELECT MAX(" & Constants.Formula.f_Id & ") FROM " & Constants.Formula.TABLE_Name & " Where " & Constants.Formula.f_RowState & " > 0;"
+            ' the Catch returns 0 and the first new formula gets id 1. Every row counts toward
+            ' the maximum, whatever its row state.
+            lstrSelectQuery = "SELECT MAX(" & Constants.Formula.f_Id & ") FROM " & Constants.Formula.TABLE_Name & ";"
 
             lobjsqliteCommand.CommandText = lstrSelectQuery
-            Dim lobjDataReader As SQLite.SQLiteDataReader = lobjsqliteCommand.ExecuteReader()
+            lobjDataReader = lobjsqliteCommand.ExecuteReader()
 
             If lobjDataReader IsNot Nothing Then
                 lobjDataReader.Read()
@@ -319,6 +320,10 @@ Public Class FormulaLocal
             Debug.Write("Problem in Fetching  MAxUserVersioIndex " & ex.Message)
             Return 0
         Finally
+            If lobjDataReader IsNot Nothing Then
+                lobjDataReader.Close()
+            End If
+            lobjDataReader = Nothing
             lobjsqliteCommand = Nothing
         End Try
 

@@ -97,9 +97,10 @@ Public Class FrmServerMWtoLDBMW
                 Else
                     ' Overwriting deletes the local entry by id and then adds it again from the
                     ' server.
-                    dlgResult = CommonDialog.MyMessage.Show("Entry already exists in LDBMW,Do you want to overwrite?", "Add Server MW to LDBMW", CStr(4))
-                    If dlgResult = MsgBoxResult.Yes Then
+                    dlgResult = CommonDialog.MyMessage.Show("Entry already exists in LDBMW,Do you want to overwrite?", "Add Server MW to LDBMW", Me.Text, CommonDialog.CustomDialogButtons.Button_Yes_No, CommonDialog.CustomDialogIcons.Icon_Warning)
+                    If dlgResult = CommonDialog.CustomDialogResults.Yes Then
                         mobjServerMWtoLDBMW.DeleteEntryFromLDBMW(lintId)
+                        mintNumberOfMarketWatch -= 1
                         If mobjServerMWtoLDBMW.AddServerMWToLDBMW(lintId, mobjGetDataForStocks) Then
                             mintNumberOfMarketWatch += 1
                             Me.mintNumberOfMarketWatch = mintNumberOfMarketWatch

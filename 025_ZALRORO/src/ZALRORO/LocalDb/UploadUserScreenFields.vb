@@ -42,7 +42,7 @@ Public Class UploadUserScreenFields
     ''' <summary>
     ''' Per-user folders are built by appending "\" and the user id to this value.
     ''' </summary>
-    Private mstrLogPath As String = Reflection.Assembly.GetExecutingAssembly().Location.ToString()
+    Private mstrLogPath As String = Path.GetDirectoryName(Reflection.Assembly.GetExecutingAssembly().Location)
 
     Public Sub New(ByVal plngUserId As Long, _
                    ByRef pobjUserScreenFieldsConn As Finisar.SQLite.SQLiteConnection, _
@@ -260,7 +260,7 @@ Public Class UploadUserScreenFields
             stringSQL.Append("INSERT INTO " & Constants.General.TABLE_USER_SCREEN_FIELDS & " SELECT ")
             stringSQL.Append(Utilities.LocalDbUtility.GetSQLNumericValue(pastrRecordContents(enumFieldPositionsInScreenFieldsFile.LineId)))
             stringSQL.Append(", ")
-            stringSQL.Append(Utilities.LocalDbUtility.GetSQLNumericValue(pastrRecordContents(enumFieldPositionsInScreenFieldsFile.ScreenName)))
+            stringSQL.Append(Utilities.LocalDbUtility.GetSQLStringValue(pastrRecordContents(enumFieldPositionsInScreenFieldsFile.ScreenName)))
             stringSQL.Append(", ")
             stringSQL.Append(Utilities.LocalDbUtility.GetSQLNumericValue(pastrRecordContents(enumFieldPositionsInScreenFieldsFile.X)))
             stringSQL.Append(", ")
@@ -272,15 +272,15 @@ Public Class UploadUserScreenFields
             stringSQL.Append(", ")
             stringSQL.Append(Utilities.LocalDbUtility.GetSQLNumericValue(pastrRecordContents(enumFieldPositionsInScreenFieldsFile.Position)))
             stringSQL.Append(", ")
-            stringSQL.Append(Utilities.LocalDbUtility.GetSQLDateValue(pastrRecordContents(enumFieldPositionsInScreenFieldsFile.DisplayName)))
+            stringSQL.Append(Utilities.LocalDbUtility.GetSQLStringValue(pastrRecordContents(enumFieldPositionsInScreenFieldsFile.DisplayName)))
             stringSQL.Append(", ")
             stringSQL.Append(Utilities.LocalDbUtility.GetSQLNumericValue(pastrRecordContents(enumFieldPositionsInScreenFieldsFile.PreferredMinWidth)))
             stringSQL.Append(", ")
-            stringSQL.Append(Utilities.LocalDbUtility.GetSQLDateValue(pastrRecordContents(enumFieldPositionsInScreenFieldsFile.HorizontalAlignment)))
+            stringSQL.Append(Utilities.LocalDbUtility.GetSQLNumericValue(pastrRecordContents(enumFieldPositionsInScreenFieldsFile.HorizontalAlignment)))
             stringSQL.Append(", ")
             stringSQL.Append(Utilities.LocalDbUtility.GetSQLNumericValue(pastrRecordContents(enumFieldPositionsInScreenFieldsFile.PreferredDecimalPlaces)))
             stringSQL.Append(", ")
-            stringSQL.Append(Utilities.LocalDbUtility.GetSQLDateValue(pastrRecordContents(enumFieldPositionsInScreenFieldsFile.ComputerModified)))
+            stringSQL.Append(Utilities.LocalDbUtility.GetSQLStringValue(pastrRecordContents(enumFieldPositionsInScreenFieldsFile.ComputerModified)))
             stringSQL.Append(", ")
             stringSQL.Append(Utilities.LocalDbUtility.GetSQLStringValue(pastrRecordContents(enumFieldPositionsInScreenFieldsFile.DateModified)))
             stringSQL.Append(", ")

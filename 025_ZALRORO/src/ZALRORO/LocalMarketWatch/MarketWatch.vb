@@ -466,7 +466,7 @@ Namespace ZALRORO.LocalMarketWatch
                     strValues(UpdateFieldPos.fu_Field2) = LocalDbUtility.GetSQLDateValue(CStr(pobjMarketWatch.Field2))
                     strValues(UpdateFieldPos.fu_Field3) = LocalDbUtility.GetSQLStringValue(pobjMarketWatch.Field3)
                     strValues(UpdateFieldPos.fu_Field4) = LocalDbUtility.GetSQLStringValue(pobjMarketWatch.Field4)
-                    strValues(UpdateFieldPos.fu_RowState) = Constants.MarketWatchBean.f_RowState & RecordStatus.UPDATED
+                    strValues(UpdateFieldPos.fu_RowState) = LocalDbUtility.GetSQLNumericValue(RecordStatus.UPDATED)
                     strValues(UpdateFieldPos.fu_Type) = LocalDbUtility.GetSQLStringValue(pobjMarketWatch.Type)
 
                     strValues(UpdateFieldPos.fu_Admin) = LocalDbUtility.GetSQLStringValue(pobjMarketWatch.Admin)
@@ -531,10 +531,11 @@ Namespace ZALRORO.LocalMarketWatch
                     mobjCommand = pobjConnection.CreateCommand()
                     ' Rows marked DELETED through RowState are hidden here, even though
                     ' DeleteMarketWatch removes rows outright.
-                    strSQL = SQL_SELECT_ALL + Constants.MarketWatchBean.f_RowState + SQL_NOT_EQUALS + RecordStatus.DELETED + SQL_ORDER_BY + Constants.MarketWatchBean.f_Name + SQL_ASC
+                    strSQL = SQL_SELECT_ALL + Constants.MarketWatchBean.f_RowState + SQL_NOT_EQUALS + RecordStatus.DELETED
                     If plngUserId > 0 Then
                         strSQL = strSQL & SQL_AND & Constants.MarketWatchBean.f_UsId & SQL_EQUALS & CStr(plngUserId)
                     End If
+                    strSQL = strSQL + SQL_ORDER_BY + Constants.MarketWatchBean.f_Name + SQL_ASC
                     mobjCommand.CommandText = strSQL
                     mobjDataReader = mobjCommand.ExecuteReader()
                     ' A Nothing reader leaves the result as Nothing, not an empty collection.

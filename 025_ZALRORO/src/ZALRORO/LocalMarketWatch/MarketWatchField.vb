@@ -308,9 +308,7 @@ Namespace ZALRORO.LocalMarketWatch
                     columnValues(MWFEdit.MWFFIELD2) = LocalDbUtility.GetSQLDateValue(CStr(pobjMWField.Field2))
                     columnValues(MWFEdit.MWFFIELD3) = LocalDbUtility.GetSQLStringValue(pobjMWField.mstrField3)
                     columnValues(MWFEdit.MWFFIELD4) = LocalDbUtility.GetSQLStringValue(pobjMWField.mstrField4)
-                    ' The row state value is built as the column name followed by the modified
-                    ' state constant, unlike the insert, which passes the bare constant.
-                    columnValues(MWFEdit.MWFROWSTATE) = MarketWatchFieldBean.f_RowState & CStr(Constants.ROWSTATE_MODIFIED)
+                    columnValues(MWFEdit.MWFROWSTATE) = CStr(Constants.ROWSTATE_MODIFIED)
 
                     pstrQuery = LocalDbUtility.GetUpdateQuery(MarketWatchFieldBean.MARKETWATCHFIELD, _
                                                             columnNames, columnValues, _

@@ -17,6 +17,7 @@ Public Class MarketWatchController
     Dim mobjMarketWatchUserFormulas As ArrayList
     Dim mobjMarketWatchTokens As MarketWatchTokensCollection
     Dim mobjMarketWatchTokensRowWise(0)() As MarketWatchToken
+    Dim marrAppendedFormulas As New ArrayList
 
     Dim mobjMarketWatchScreen As LocalDb.Screen
     Dim mobjMarketWatchFormulaScreen As LocalDb.Screen
@@ -158,13 +159,16 @@ Public Class MarketWatchController
         Return False
     End Function
     ''' <summary>
-    ''' Appends to the full field list, which must already be built. Each call to Add or Edit
-    ''' appends the formulas again.
+    ''' Appends to the full field list, which must already be built. A formula already appended
+    ''' since the list was last built is not appended again.
     ''' </summary>
     Private Sub AddSelectedFormulas()
         If Not mobjMarketWatchSelectedFormulas Is Nothing AndAlso mobjMarketWatchSelectedFormulas.Count > 0 Then
             For intCount As Integer = 0 To mobjMarketWatchSelectedFormulas.Count - 1
-                mobjMarketWatchFields.Add(mobjMarketWatchSelectedFormulas.Item(intCount))
+                If Not marrAppendedFormulas.Contains(mobjMarketWatchSelectedFormulas.Item(intCount)) Then
+                    mobjMarketWatchFields.Add(mobjMarketWatchSelectedFormulas.Item(intCount))
+                    marrAppendedFormulas.Add(mobjMarketWatchSelectedFormulas.Item(intCount))
+                End If
             Next intCount
         End If
 
@@ -221,9 +225,9 @@ Public Class MarketWatchController
                 MarketWatchToken.DeleteTokens(mobjConnection, intMarketWatchId)
                 MarketWatchField.DeleteFields(mobjConnection, intMarketWatchId)
                 LocalMarketWatch.MarketWatch.DeleteMarketWatch(mobjConnection, intMarketWatchId)
-                ' The cached state is cleared whenever this controller holds a list id, whichever
-                ' id was deleted.
-                If mintMarketWatchId > 0 Then
+                ' The cached state is cleared only when the deleted id is the list this controller
+                ' holds.
+                If mintMarketWatchId > 0 AndAlso intMarketWatchId = mintMarketWatchId Then
                     mobjMarketWatchTokens = Nothing
                     mobjMarketWatchTokensRowWise = Nothing
                     mobjMarketWatchSelectedFields = Nothing
@@ -276,6 +280,7 @@ Public Class MarketWatchController
     Public Sub GenerateMWFieldList()
         If Not mobjMarketWatchScreen.ScreenFieldsArray Is Nothing AndAlso Not mobjMarketWatch Is Nothing Then
             mobjMarketWatchFields = New MarketWatchFieldsCollection
+            marrAppendedFormulas.Clear()
             For LegNo As Integer = 0 To mobjMarketWatch.NoOfLegs - 1
                 For Each objScreenField As LocalDb.Screen.ScreenField In mobjMarketWatchScreen.ScreenFieldsArray
                     If Not objScreenField Is Nothing AndAlso objScreenField.ExchangeId = 0 Then
@@ -366,10 +371,11 @@ Public Class MarketWatchController
             Dim intArraylength As Integer = CInt(mobjMarketWatchTokens.Count / 1)
 
             Try
-                ' With no tokens the array is not resized, so it keeps its previous shape (at
-                ' first, one row with no leg array).
+                ' With no tokens the array is reset to hold no rows.
                 If intArraylength > 0 Then
                     ReDim mobjMarketWatchTokensRowWise(intArraylength - 1)
+                Else
+                    ReDim mobjMarketWatchTokensRowWise(-1)
                 End If
                 For intCount As Integer = 0 To intArraylength - 1
                     ReDim mobjMarketWatchTokensRowWise(intCount)(mobjMarketWatch.NoOfLegs - 1)

@@ -67,7 +67,8 @@ Namespace ZALRORO.LocalMarketWatch
 #Region " Public Shared Method To Add Fields To Market Watch"
         ''' <summary>
         ''' Inserts every field in the collection as a new row, each getting a fresh Id. Returns
-        ''' False when the connection or collection is Nothing, or when the loop throws.
+        ''' False when the connection or collection is Nothing, when the loop throws, or when a row
+        ''' is not written.
         ''' </summary>
         Public Shared Function AddFields(ByRef pobjConnection As SQLiteConnection, _
                                          ByRef pobjMWFields As MarketWatchFieldsCollection, _
@@ -94,6 +95,7 @@ Namespace ZALRORO.LocalMarketWatch
                     ' selected fields at 3, 7 and 5 give 8. With no saved selected field the count
                     ' starts at 1.
                     lshrtPosition = lshrtPosition + 1
+                    Dim lblnResult As Boolean = True
 
                     ' When pblnFixPosition is True, every field in the collection, saved or not,
                     ' is renumbered in collection order from the starting position.
@@ -101,12 +103,14 @@ Namespace ZALRORO.LocalMarketWatch
                         If pblnFixPosition Then
                             lobjMarketWatchField.Position = lshrtPosition
                         End If
-                        ' The result of AddField is not checked. True from this method means the
-                        ' loop finished, not that every row was written.
-                        AddField(pobjConnection, lobjMarketWatchField)
+                        ' A row that is not written makes this method return False. The remaining
+                        ' fields are still written.
+                        If Not AddField(pobjConnection, lobjMarketWatchField) Then
+                            lblnResult = False
+                        End If
                         lshrtPosition += 1
                     Next
-                    Return True
+                    Return lblnResult
                 Catch ex As Exception
                     Return False
                 Finally
@@ -154,10 +158,9 @@ Namespace ZALRORO.LocalMarketWatch
                     ' gives 42. The Id is read and then used by a separate insert, so two inserts
                     ' on the same table between these steps would both get 42.
                     lintId = LocalDbUtility.GetMaxId(pobjConnection, MarketWatchFieldBean.MARKETWATCHFIELD, MarketWatchFieldBean.f_Id) + 1
-                    ' The Id is set on the object before the insert runs. If the insert fails, the
-                    ' object still holds the new Id.
-                    pobjMWField.Id = lintId
-                    columnValues(MWFAdd.MWFID) = LocalDbUtility.GetSQLNumericValue(CStr(pobjMWField.Id))
+                    ' The Id is set on the object only after the insert runs. If the insert fails,
+                    ' the object keeps its previous Id.
+                    columnValues(MWFAdd.MWFID) = LocalDbUtility.GetSQLNumericValue(CStr(lintId))
                     columnValues(MWFAdd.MWFMWID) = LocalDbUtility.GetSQLNumericValue(CStr(pobjMWField.MarketWatchId))
                     columnValues(MWFAdd.MWFFieldId) = LocalDbUtility.GetSQLNumericValue(CStr(pobjMWField.FieldId))
                     ' A field whose FieldId equals PositionField.Position is stored with position
@@ -192,6 +195,7 @@ Namespace ZALRORO.LocalMarketWatch
                                                                 columnNames, columnValues, MWFAdd.MWFROWSTATE, True)
                     pobjCommand.CommandText = pstrQuery
                     pobjCommand.ExecuteNonQuery()
+                    pobjMWField.Id = lintId
                     Return True
                 Catch ex As Exception
                     Return False
@@ -416,9 +420,8 @@ Namespace ZALRORO.LocalMarketWatch
 
         ''' <summary>
         ''' Loads the fields of one market watch in ascending position order, skipping rows marked
-        ''' deleted. Returns Nothing when the connection is Nothing or the query fails before
-        ''' reading. If a row fails while reading, the exception is swallowed and the rows read so
-        ''' far are returned.
+        ''' deleted. Returns Nothing when the connection is Nothing, or when the query or the
+        ''' reading of any row fails, in which case the error is logged.
         ''' </summary>
         Public Shared Function GetFields(ByRef pobjConnection As SQLiteConnection, _
                                          ByVal pintMarketWatchId As Integer, _
@@ -450,6 +453,8 @@ Namespace ZALRORO.LocalMarketWatch
                         End While
                     End If
                 Catch ex As Exception
+                    Logger.WriteLog(TRIPLEDOTS & ex.Message)
+                    objMarketWatchFields = Nothing
                 Finally
                     If Not pobjCommand Is Nothing Then
                         pobjCommand = Nothing

@@ -110,7 +110,7 @@ Namespace ZALRORO.LocalMarketWatch
         End Function
 
         Public Function Add(ByVal pobjMarketWatchField As MarketWatchField) As Boolean
-            Return (List.Add(pobjMarketWatchField))
+            Return (List.Add(pobjMarketWatchField) >= 0)
         End Function
 
         Public Sub Remove(ByVal pobjMarketWatchField As MarketWatchField)

@@ -123,7 +123,7 @@ Public Class MarketWatchTokensCollection
     End Function
 
     Public Overloads Function Add(ByVal pobjMarketWatchToken As MarketWatchToken) As Boolean
-        Return CBool(List.Add(pobjMarketWatchToken))
+        Return List.Add(pobjMarketWatchToken) >= 0
     End Function
 
     ''' <summary>

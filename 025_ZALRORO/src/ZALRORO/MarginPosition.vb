@@ -559,7 +559,7 @@ Public Class MarginPosition
                     If intCount < 0 Then
                         pstrMarginPositionStream = String.Empty
                     Else
-                        pstrMarginPositionStream = pstrMarginPositionStream
+                        pstrMarginPositionStream = pstrMarginPositionStream.Substring(intCount + CStr(General.RECORDSEPARATOR).Length)
                     End If
 
                 End If
@@ -733,7 +733,7 @@ Public Class MarginPosition
                         mstrMarginPositionStream(g.MPFIELD3) = objRecHelper.getField(0, 44)
                         mstrMarginPositionStream(g.MPFIELD4) = objRecHelper.getField(0, 45)
                         mstrMarginPositionStream(g.MPROWSTATE) = objRecHelper.getField(0, 46)
-                        mstrMarginPositionStream(g.Identifier) = objRecHelper.getField(0, 49)
+                        mstrMarginPositionStream(g.Identifier) = objRecHelper.getField(0, MarginPositionMessage.Identifier)
 
                         If Not String.IsNullOrWhiteSpace(objRecHelper.getField(0, 58)) Then
                             mstrMarginPositionStream(g.MPAdminUSId) = objRecHelper.getField(0, 58)
@@ -819,7 +819,7 @@ Public Class MarginPosition
                 objCmdForInsert.Parameters.AddWithValue("@MarginPosition", mstrMarginPositionStream(g.MPCNID))
                 objCmdForInsert.Parameters.AddWithValue("@ExId", mstrMarginPositionStream(g.MPEXID))
                 objCmdForInsert.Parameters.AddWithValue("@MarketId", mstrMarginPositionStream(g.MPMarketID))
-                objCmdForInsert.Parameters.AddWithValue("@UsId", mstrMarginPositionStream(g.MPSCID))
+                objCmdForInsert.Parameters.AddWithValue("@UsId", mstrMarginPositionStream(g.MPUSID))
                 objCmdForInsert.ExecuteNonQuery()
             End If
         Catch Exp As Exception
@@ -1107,7 +1107,7 @@ Public Class MarginPosition
                 Dim lobjData(NUMBER_OF_COLUMNS) As String
 
                 For intIndex = 1 To NUMBER_OF_COLUMNS
-                    lobjData(intIndex) = GetStringValue(lobjReader.GetString(intIndex - 1))
+                    lobjData(intIndex) = GetStringValue(Convert.ToString(lobjReader.GetValue(intIndex - 1)))
                 Next
 
                 Try

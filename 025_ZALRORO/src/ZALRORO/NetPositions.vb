@@ -13,7 +13,7 @@ Namespace ZALRORO
         ''' pintRecordType 0 checks all three views, while a view id limits creation to that view.
         ''' </summary>
         Public Shared Function CheckViews(ByRef pobjConnection As SqlConnection, plngUserIdForConnection As Long, pstrAppPath As String, Optional pintRecordType As Integer = 0, Optional pblnCheckTable As Boolean = False) As Boolean
-            Dim blnStatus As Boolean
+            Dim blnStatus As Boolean = True
             Dim intViewFound As Integer = 0
 
             If pblnCheckTable Then
@@ -29,7 +29,7 @@ Namespace ZALRORO
                             ' A missing view that was not requested is still counted but left
                             ' uncreated.
                             If pintRecordType = 0 OrElse pintRecordType = VIEW_VVNETPOSITON_ID Then
-                                blnStatus = CreateView(pobjConnection, VIEW_VVNETPOSITON)
+                                blnStatus = CreateView(pobjConnection, VIEW_VVNETPOSITON) AndAlso blnStatus
                             End If
                             intViewFound += 1
                             ' When the requested view had to be created, its CreateView result is
@@ -41,7 +41,7 @@ Namespace ZALRORO
 
                         If Not LocalDbUtilitySQL.DoesViewExist(VIEW_VVSCRIPTWISENETPOSITION, pobjConnection) Then
                             If pintRecordType = 0 OrElse pintRecordType = VIEW_VVSCRIPTWISENETPOSITION_ID Then
-                                blnStatus = CreateView(pobjConnection, VIEW_VVSCRIPTWISENETPOSITION)
+                                blnStatus = CreateView(pobjConnection, VIEW_VVSCRIPTWISENETPOSITION) AndAlso blnStatus
                             End If
                             intViewFound += 1
                             If pintRecordType = VIEW_VVSCRIPTWISENETPOSITION_ID Then Return blnStatus
@@ -51,7 +51,7 @@ Namespace ZALRORO
 
                         If Not LocalDbUtilitySQL.DoesViewExist(VIEW_VVCLIENTWISENETPOSITION, pobjConnection) Then
                             If pintRecordType = 0 OrElse pintRecordType = VIEW_VVCLIENTWISENETPOSITION_ID Then
-                                blnStatus = CreateView(pobjConnection, VIEW_VVCLIENTWISENETPOSITION)
+                                blnStatus = CreateView(pobjConnection, VIEW_VVCLIENTWISENETPOSITION) AndAlso blnStatus
                             End If
                             intViewFound += 1
                             If pintRecordType = VIEW_VVCLIENTWISENETPOSITION_ID Then Return blnStatus
@@ -60,9 +60,9 @@ Namespace ZALRORO
                         End If
 
                         ' Every branch above adds one, so this is reached with 3 whenever the
-                        ' connection is open. With pintRecordType 0, a failed CreateView does not
-                        ' change the result.
-                        If intViewFound = 3 Then Return True
+                        ' connection is open. With pintRecordType 0, a failed CreateView makes
+                        ' the result False.
+                        If intViewFound = 3 Then Return blnStatus
                     End If
 
                     ' Reached only when no connection could be opened.

@@ -97,6 +97,9 @@ Public Class OrderMessageProcessor
         Else
             _strDateTime = GetFormattedValue(pstrOrderMsgArr(39), DataType.DATA_TYPE_DATE_TIME, 0, EMPTY_STRING)
         End If
+        If GetStringValue(pstrOrderMsgArr(25)) = EMPTY_STRING Then
+            pstrOrderMsgArr(25) = ZERO_VALUE_STRING
+        End If
         _lngFilledQty = GetStringValue(pstrOrderMsgArr(25))
         If pstrOrderMsgArr(4) = MKT_CURRENCY_VALUE Then
             _dblLimitPrice = GetFormattedValue(pstrOrderMsgArr(31), DataType.DATA_TYPE_DOUBLE, 4, EMPTY_STRING)

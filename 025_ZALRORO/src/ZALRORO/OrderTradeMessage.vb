@@ -50,6 +50,8 @@ Public Class OrderTradeMessage
     ''' first. The counter is Shared, so all instances draw from one sequence.
     ''' </summary>
     Private Shared _lngMessageId As Integer
+    Private Shared _lngMessageIdUserId As Long
+    Private Shared ReadOnly _objMessageIdLock As New Object
     ''' <summary>
     ''' Arrays declared with this bound hold indexes 0 to 20: one slot per column plus the unused
     ''' slot 0.
@@ -164,20 +166,25 @@ Public Class OrderTradeMessage
             Dim sql As String
             ' Example: a highest stored id of 41 gives 42 for this row and 43 for the next,
             ' without re-reading the table.
-            If _lngMessageId = 0 Then
-                _lngMessageId = GetMaxMessageId(pobjConnection)
-            End If
-            _lngMessageId = _lngMessageId + 1
-            Dim lngCurrentId As Long = _lngMessageId
+            Dim lngCurrentId As Long
+            SyncLock _objMessageIdLock
+                If _lngMessageId = 0 OrElse _lngMessageIdUserId <> plngUserIdForConnection Then
+                    _lngMessageId = GetMaxMessageId(pobjConnection)
+                    _lngMessageIdUserId = plngUserIdForConnection
+                End If
+                _lngMessageId = _lngMessageId + 1
+                lngCurrentId = _lngMessageId
+            End SyncLock
             Dim strMessageType As String = pstrCurrentOrderTrade(0)
-            ' Element 0 selects the layout. Any other stream type fills nothing, so the array
-            ' keeps its earlier contents; on the first call it is still Nothing and the insert
-            ' returns False.
+            ' Element 0 selects the layout. Any other stream type inserts nothing and returns
+            ' False.
             Select Case strMessageType
                 Case MESSAGE_ORDER_STREAM
                     SetOrderMessage(pstrCurrentOrderTrade)
                 Case MESSAGE_TRADE_STREAM, _strTradeStream
                     SetTradeMessage(pstrCurrentOrderTrade)
+                Case Else
+                    Return False
             End Select
             ' The setters leave the id and message slots empty, so they are filled here.
             CurrentOrderTradeMessage(MESSAGE_COLUMNS.f_OTMID) = lngCurrentId

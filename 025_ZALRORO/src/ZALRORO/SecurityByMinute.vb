@@ -55,6 +55,7 @@ Public Class SecurityByMinute
                         Return True
                     End If
                 End If
+                Return False
             End If
             Return True
         Catch objExcp As Exception

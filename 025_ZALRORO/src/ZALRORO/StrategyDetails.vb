@@ -462,7 +462,7 @@ Public Class StrategyDetails
             mstrStrategyName = pobjctlInheritedListView.CheckedItems(0).SubItems(QuoteStrategyColumns.StrategyName).Text
             mstrBOUserId = pobjctlInheritedListView.CheckedItems(0).SubItems(QuoteStrategyColumns.BackOfficeId).Text
             mlngUserId = CLng(pobjctlInheritedListView.CheckedItems(0).SubItems(QuoteStrategyColumns.UserId).Text)
-            mshtProClientIndicator = GetProClientIndicator(CBool(pobjctlInheritedListView.CheckedItems(0).SubItems(QuoteStrategyColumns.ProClient).Text))
+            mshtProClientIndicator = If(IsNumeric(pobjctlInheritedListView.CheckedItems(0).SubItems(QuoteStrategyColumns.ProClient).Text), CShort(pobjctlInheritedListView.CheckedItems(0).SubItems(QuoteStrategyColumns.ProClient).Text), GetProClientIndicator(CBool(pobjctlInheritedListView.CheckedItems(0).SubItems(QuoteStrategyColumns.ProClient).Text)))
             mstrExchangeString = pobjctlInheritedListView.CheckedItems(0).SubItems(QuoteStrategyColumns.ExhangeString).Text
             ' The CInt result is narrowed into a Short field, so a value above 32767 throws an
             ' overflow even though CInt itself accepts it.
@@ -482,7 +482,7 @@ Public Class StrategyDetails
             mdblSellPriceLimit = CDbl(pobjctlInheritedListView.CheckedItems(0).SubItems(QuoteStrategyColumns.SellPrice).Text)
             ' From here on, blank cells are skipped, so the matching field keeps whatever value it
             ' had before the call instead of being reset to zero.
-            If pobjctlInheritedListView.CheckedItems(0).SubItems(QuoteStrategyColumns.Frequency).Text.Trim.Length > 0 Then mshtFrequency = GetFrequecyId(pobjctlInheritedListView.CheckedItems(0).SubItems(QuoteStrategyColumns.Frequency).Text)
+            If pobjctlInheritedListView.CheckedItems(0).SubItems(QuoteStrategyColumns.Frequency).Text.Trim.Length > 0 Then mshtFrequency = If(IsNumeric(pobjctlInheritedListView.CheckedItems(0).SubItems(QuoteStrategyColumns.Frequency).Text), CShort(pobjctlInheritedListView.CheckedItems(0).SubItems(QuoteStrategyColumns.Frequency).Text), GetFrequecyId(pobjctlInheritedListView.CheckedItems(0).SubItems(QuoteStrategyColumns.Frequency).Text))
 			If pobjctlInheritedListView.CheckedItems(0).SubItems(QuoteStrategyColumns.NoOfRounds).Text.Trim.Length > 0 Then mlngNoOfRounds = CLng(pobjctlInheritedListView.CheckedItems(0).SubItems(QuoteStrategyColumns.NoOfRounds).Text)
             If pobjctlInheritedListView.CheckedItems(0).SubItems(QuoteStrategyColumns.Duration).Text.Trim.Length > 0 Then mdblDurationInMin = CDbl(pobjctlInheritedListView.CheckedItems(0).SubItems(QuoteStrategyColumns.Duration).Text)
             If pobjctlInheritedListView.CheckedItems(0).SubItems(QuoteStrategyColumns.Executed_Buy_Rounds).Text.Trim.Length > 0 Then mintLV_Executed_Buy_Rounds = CInt(pobjctlInheritedListView.CheckedItems(0).SubItems(QuoteStrategyColumns.Executed_Buy_Rounds).Text.Trim)
@@ -521,9 +521,8 @@ Public Class StrategyDetails
             lobjctlListViewItem = pobjctlInheritedListView.Items.Insert(0, mlngStrategyId)
             ' Sub-items are appended strictly in this order. Each value's index is its position in
             ' this list plus one. Numbers are turned into text using the current culture.
-            lobjctlListViewItem.SubItems.Add(mlngStrategyId)
-            lobjctlListViewItem.SubItems.Add(mstrStatus)
             lobjctlListViewItem.SubItems.Add(mstrStrategyName)
+            lobjctlListViewItem.SubItems.Add(mstrStatus)
             lobjctlListViewItem.SubItems.Add(mstrBOUserId)
             lobjctlListViewItem.SubItems.Add(mlngUserId)
             lobjctlListViewItem.SubItems.Add(mshtProClientIndicator)

@@ -103,7 +103,7 @@ Public Class TradeMessageProcessor
 			mstrInstrumentID = GetStringValue(pstrTradeMsgArr(10))
 			mstrSymbol = GetStringValue(pstrTradeMsgArr(11))
 			mstrUnderlyingAssetSymbol = GetStringValue(pstrTradeMsgArr(12))
-			If GetStringValue(pstrTradeMsgArr(13)) = PipeMessages.Empty Then pstrTradeMsgArr(13) = "NULL"
+			If GetStringValue(pstrTradeMsgArr(13)) = PipeMessages.Empty Then pstrTradeMsgArr(13) = "0"
 			mlngExpirationDate = Long.Parse(GetStringValue(pstrTradeMsgArr(13)))
 			mstrUnderlyingAssetSecurityID = GetStringValue(pstrTradeMsgArr(15))
 			If GetStringValue(pstrTradeMsgArr(14)) = PipeMessages.Empty Then pstrTradeMsgArr(14) = "0"
@@ -134,6 +134,7 @@ Public Class TradeMessageProcessor
 			mstrTransactionNotes = GetStringValue(pstrTradeMsgArr(27))
 			mstrStrategy = GetStringValue(pstrTradeMsgArr(35))
 			mstrUnderlyingISIN = GetStringValue(pstrTradeMsgArr(51))
+			mstrUnderlyingSecurityID = GetStringValue(pstrTradeMsgArr(51))
 
 		End If
 

@@ -97,7 +97,7 @@ Public Class UserDeposit
         ' Entries are placed by enum index, so swapping the order of these two assignments does
         ' not change the column order.
         mstrTableCreationQuery(eUDS.UDDepositLevel) = UserDepositBean.f_DepositLevel & CREATEQUERY_INTEGER
-        mstrTableCreationQuery(eUDS.UDDeposit) = UserDepositBean.f_Deposit & CREATEQUERY_ID
+        mstrTableCreationQuery(eUDS.UDDeposit) = UserDepositBean.f_Deposit & CREATEQUERY_DYNAMICTYPENUMERIC
         mstrTableCreationQuery(eUDS.UDBankTransferAmount) = UserDepositBean.f_BankTransferAmount & CREATEQUERY_DYNAMICTYPENUMERIC
         mstrTableCreationQuery(eUDS.UDLedgerAmount) = UserDepositBean.f_LedgerAmount & CREATEQUERY_DYNAMICTYPENUMERIC
         mstrTableCreationQuery(eUDS.UDNonCashComponent) = UserDepositBean.f_NonCashComponent & CREATEQUERY_DYNAMICTYPENUMERIC
@@ -211,8 +211,8 @@ Public Class UserDeposit
             marrUDFieldValue(eUDS.UDLastUpdatedAt) = LocalDbUtilitySQL.GetSQLITEDateValue(Me.marrUDData(eUDS.UDLastUpdatedAt))
             marrUDFieldValue(eUDS.UDFIELD1) = LocalDbUtilitySQL.GetSQLNumericValue(Me.marrUDData(eUDS.UDFIELD1))
             marrUDFieldValue(eUDS.UDFIELD2) = LocalDbUtilitySQL.GetSQLITEDateValue(Me.marrUDData(eUDS.UDFIELD2))
-            marrUDFieldValue(eUDS.UDFIELD3) = LocalDbUtilitySQL.GetSQLNumericValue(Me.marrUDData(eUDS.UDFIELD3))
-            marrUDFieldValue(eUDS.UDFIELD4) = LocalDbUtilitySQL.GetSQLNumericValue(Me.marrUDData(eUDS.UDFIELD4))
+            marrUDFieldValue(eUDS.UDFIELD3) = LocalDbUtilitySQL.GetSQLStringValue(Me.marrUDData(eUDS.UDFIELD3))
+            marrUDFieldValue(eUDS.UDFIELD4) = LocalDbUtilitySQL.GetSQLStringValue(Me.marrUDData(eUDS.UDFIELD4))
             marrUDFieldValue(eUDS.UDROWSTATE) = LocalDbUtilitySQL.GetSQLNumericValue(Me.marrUDData(eUDS.UDROWSTATE))
 
             If blnAdd Then
@@ -362,6 +362,7 @@ Public Class UserDeposit
                         mstrQuery = SELECT_ & UserDepositBean.f_Id & _FROM_ & Constants.General.TABLE_USER_DEPOSITS & _WHERE_ & UserDepositBean.f_Id & EQUAL_TO & "@Id"
 
                         mobjSqlCommand = pobjConnection.CreateCommand
+                        mobjSqlCommand.Transaction = mobjSqlTransaction
                         mobjSqlCommand.CommandText = mstrQuery.ToString
                         mobjSqlCommand.Parameters.AddWithValue("@Id", marrUDData(eUDS.UDID))
                         mobjReader = mobjSqlCommand.ExecuteReader()
@@ -382,7 +383,7 @@ Public Class UserDeposit
                         ' A record whose query could not be built is skipped and not counted,
                         ' while the rest of the batch still commits.
                         If mstrUDInsertQuery <> NULL_STRING Then
-                            LocalDbUtilitySQL.ExecuteInsertQuery(pobjConnection, mstrUDInsertQuery)
+                            LocalDbUtilitySQL.ExecuteInsertQuery(pobjConnection, mstrUDInsertQuery, mobjSqlCommand)
                             plngCount += 1
                         Else
                             System.Console.WriteLine("Error in Set User Deposit")
@@ -391,8 +392,8 @@ Public Class UserDeposit
                 End If
             Next
 
-            mblnReturn = True
             mobjSqlTransaction.Commit()
+            mblnReturn = True
 
         Catch ex As Exception
             System.Console.WriteLine(ex.Message)
@@ -559,12 +560,11 @@ Public Class UserDeposit
                     mintRetries = RETRY_ATTEMPTS
                     mobjRecordHelper = New RecordSplitter.RecordHelper(mstrDownloadedData)
                     If mobjRecordHelper.getField(0, 0).Equals(REQUEST_FUTURE_EXPIRY) Then
-                        SetUserDeposit(pobjConnection, plngUserId, mstrDownloadedData, plngCount)
-                        mblnReturn = True
+                        mblnReturn = SetUserDeposit(pobjConnection, plngUserId, mstrDownloadedData, plngCount, NULL_STRING)
                         ' A BATCH_SIZE of 0 means a single request. A non-numeric count in header
                         ' field 2 makes Integer.Parse throw, and that is handled as a failed
                         ' attempt.
-                        If BATCH_SIZE = 0 Or Integer.Parse(mobjRecordHelper.getField(0, 2)) < BATCH_SIZE Or mintRetries = 0 Then
+                        If Not mblnReturn OrElse (BATCH_SIZE = 0 Or Integer.Parse(mobjRecordHelper.getField(0, 2)) < BATCH_SIZE Or mintRetries = 0) Then
                             mblnSuccess = True
                         Else
                             ' marrUDData holds the last record SetUserDeposit parsed, so the next

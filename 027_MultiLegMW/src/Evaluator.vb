@@ -85,6 +85,7 @@ Public Class Evaluator
                                 If (mobjFactory.GetOperandCount(lstrTopOper) >= 0) Then
                                     lstrElement = CStr(lobjStack.Pop)
                                     pobjListPostFixElements.Add(New Element(Element.TYPE_OPERATOR, lstrElement, mobjFactory))
+                                    Exit While
                                 Else
                                     Exit While
                                 End If
@@ -211,6 +212,9 @@ Public Class Evaluator
             End If
             lstrPreviousElement = lstrChar
         Next
+        If lintLeftBrace <> 0 Then
+            Throw New Exception(Constants.ErrorFunctionStr)
+        End If
         VerifyData = True
     End Function
 
@@ -267,7 +271,9 @@ Public Class Evaluator
         ReDim pobjElements(mobjListPostFixElements.Length - 1)
 
         For lintCount = 0 To mobjListPostFixElements.Length - 1
-            pobjElements(lintCount) = evalPostfix(pobjEvaluationContext, mobjListPostFixElements(lintCount))
+            If mobjListPostFixElements(lintCount) IsNot Nothing Then
+                pobjElements(lintCount) = evalPostfix(pobjEvaluationContext, mobjListPostFixElements(lintCount))
+            End If
         Next
         Evaluate = (pobjElements)
     End Function
@@ -301,8 +307,8 @@ Public Class Evaluator
     End Function
 
     ''' <summary>
-    ''' Same stack walk for a postfix list passed in by the caller. It calls the Execute overload
-    ''' that takes no context.
+    ''' Same stack walk for a postfix list passed in by the caller. It passes the caller's context
+    ''' to Execute; without one, variables keep the DoubleValue the caller set on them.
     ''' </summary>
     Public Function EvaluateExpr(ByVal pobjPostFixElements As ArrayList, Optional ByVal pobjEvaluationContext As EvaluationContext = Nothing) As Element
         Dim lpobjStack As ObjectStack
@@ -321,7 +327,11 @@ Public Class Evaluator
                 lpobjStack.Push(pobjElement)
             ElseIf pobjElement.IsOperator() Then
                 pobjOperands = lpobjStack.PopArray(pobjElement.OperandCount)
-                presultobjElement = mobjFactory.Execute(pobjElement.Operator, pobjOperands)
+                If pobjEvaluationContext Is Nothing Then
+                    presultobjElement = mobjFactory.Execute(pobjElement.Operator, pobjOperands)
+                Else
+                    presultobjElement = mobjFactory.Execute(pobjElement.Operator, pobjOperands, pobjEvaluationContext)
+                End If
                 lpobjStack.Push(presultobjElement)
             End If
         Next

@@ -120,9 +120,8 @@ Public Class FunctionFactory
             ElseIf pstrOperator = a.g.젗() Then
                 objReturn = New Element(dbl1 * dbl2)
             ElseIf pstrOperator = a.g.졎() Then
-                ' A divisor of zero or below returns a whole-number 0 instead of dividing. For
-                ' example, 6 and -3 give 0, not -2.
-                If dbl2 > 0 Then
+                ' A divisor of zero returns a whole-number 0 instead of dividing.
+                If dbl2 <> 0 Then
                     objReturn = New Element(dbl1 / dbl2)
                 Else
                     objReturn = New Element(CLng(0))
@@ -197,8 +196,8 @@ Public Class FunctionFactory
             ElseIf pstrOperator = a.g.젗() Then
                 obj = New Element(dbl1 * dbl2)
             ElseIf pstrOperator = a.g.졎() Then
-                ' Same zero-or-negative divisor rule as the context-free overload.
-                If dbl2 > 0 Then
+                ' Same zero divisor rule as the context-free overload.
+                If dbl2 <> 0 Then
                     obj = New Element(dbl1 / dbl2)
                 Else
                     obj = New Element(CLng(0))

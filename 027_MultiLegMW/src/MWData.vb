@@ -29,7 +29,9 @@ Public Class MWData
                     ' A missing or blank update keeps the old value, so the cell shows Same,
                     ' not a change.
                     If value Is Nothing OrElse value = SELNEZO.Utilities.g_Blank_String Then
-                        value = myvalue
+                        State = GridConstants.CellState.Same
+                        PreviousState = State
+                        Exit Property
                     End If
 
                     If myvalue = SELNEZO.Utilities.g_Blank_String Then

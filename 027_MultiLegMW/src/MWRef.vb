@@ -383,12 +383,12 @@ Public Class MWRef
                                 End Select
                             End If
                             ' Cell 37 takes its colour from fields 8 and 10. The loop runs in
-                            ' ascending order, so when both are non-blank, field 10 sets the final
-                            ' state. A non-blank, non-numeric field 10 throws into the outer
-                            ' handler, which ends the whole update and returns True.
+                            ' ascending order, so when both are numeric, field 10 sets the final
+                            ' state. A non-numeric field 10 leaves the state of cell 37 as it
+                            ' was.
                             If _ShowSymbolColor Then
                                 If lintIndex = 10 Then
-                                    If lstrNewBroadCast(lintIndex).Trim.Length <> 0 Then
+                                    If IsNumeric(lstrNewBroadCast(lintIndex)) Then
                                         If CDbl(lstrNewBroadCast(lintIndex)) > 0 Then
                                             marrMWData(37).State = Constant.GridConstants.CellState.HIGH
                                         ElseIf CDbl(lstrNewBroadCast(lintIndex)) < 0 Then
@@ -401,12 +401,12 @@ Public Class MWRef
                                 ElseIf lintIndex = 8 Then
                                     If lstrNewBroadCast(lintIndex).Trim.Length <> 0 Then
                                         'comparing m(8) with ol(21) to set the color
-                                        If (marrMWData.Length >= 21 AndAlso Not marrMWData(21) Is Nothing AndAlso marrMWData(21).Value.Trim.Length > 0) Then
-                                            If lstrNewBroadCast(lintIndex) > marrMWData(21).Value Then
+                                        If (marrMWData.Length >= 21 AndAlso Not marrMWData(21) Is Nothing AndAlso marrMWData(21).Value.Trim.Length > 0 AndAlso IsNumeric(marrMWData(21).Value) AndAlso IsNumeric(lstrNewBroadCast(lintIndex))) Then
+                                            If CDbl(lstrNewBroadCast(lintIndex)) > CDbl(marrMWData(21).Value) Then
                                                 marrMWData(37).State = Constant.GridConstants.CellState.HIGH
-                                            ElseIf lstrNewBroadCast(lintIndex) < marrMWData(21).Value Then
+                                            ElseIf CDbl(lstrNewBroadCast(lintIndex)) < CDbl(marrMWData(21).Value) Then
                                                 marrMWData(37).State = Constant.GridConstants.CellState.LOW
-                                            ElseIf lstrNewBroadCast(lintIndex) = marrMWData(21).Value Then
+                                            ElseIf CDbl(lstrNewBroadCast(lintIndex)) = CDbl(marrMWData(21).Value) Then
                                                 marrMWData(37).State = Constant.GridConstants.CellState.UNCHANGED
                                             End If
                                         End If
@@ -416,9 +416,9 @@ Public Class MWRef
                         End If
                     Next
                 Case Global.Constants.MessageIdentifiers.MESSAGE_OPEN_INTEREST_TEXT
-                    ' Fields 5, 6 and 7 go to cells 34, 55 and 56. Any later field reuses the last
-                    ' mapped cell.
-                    For lintCntr = 5 To lstrNewBroadCast.Length - 1
+                    ' Fields 5, 6 and 7 go to cells 34, 55 and 56. Later fields are not mapped to
+                    ' a cell.
+                    For lintCntr = 5 To Math.Min(CInt(ValuePositionIn70.OpenInterestLow), lstrNewBroadCast.Length - 1)
                         Select Case lintCntr
                             Case 5
                                 lintStartTokenIndex = 34
@@ -520,14 +520,20 @@ Public Class MWRef
     End Function
 
     Private mCountdown As Threading.Timer
+    Private ReadOnly mAlertLock As New Object
+    Private mAlertToken As Object
     Public Sub StartAlert()
         If Not marrMWData Is Nothing AndAlso marrMWData.Length > 0 Then
-            ' Timeout.Infinite as the period makes this a one-shot timer that calls Target once
-            ' after the delay.
-            mCountdown = New Threading.Timer(AddressOf Target, Nothing, AlertSelectionDuration * 1000, Timeout.Infinite)
-            For Each mw As MWData In MWDataArray
-                If Not mw Is Nothing Then mw.PromptAlert = True
-            Next
+            SyncLock mAlertLock
+                If mCountdown IsNot Nothing Then mCountdown.Dispose()
+                mAlertToken = New Object
+                ' Timeout.Infinite as the period makes this a one-shot timer that calls Target once
+                ' after the delay.
+                mCountdown = New Threading.Timer(AddressOf Target, mAlertToken, AlertSelectionDuration * 1000, Timeout.Infinite)
+                For Each mw As MWData In MWDataArray
+                    If Not mw Is Nothing Then mw.PromptAlert = True
+                Next
+            End SyncLock
         End If
 
     End Sub
@@ -538,10 +544,14 @@ Public Class MWRef
     ''' </summary>
     Private Sub Target(ByVal state As Object)
         Try
-            If mCountdown IsNot Nothing Then mCountdown = Nothing
-            For Each mw As MWData In MWDataArray
-                If Not mw Is Nothing Then mw.PromptAlert = False
-            Next
+            SyncLock mAlertLock
+                If state IsNot mAlertToken Then Return
+                If mCountdown IsNot Nothing Then mCountdown.Dispose() : mCountdown = Nothing
+                mAlertToken = Nothing
+                For Each mw As MWData In MWDataArray
+                    If Not mw Is Nothing Then mw.PromptAlert = False
+                Next
+            End SyncLock
         Catch ex As Exception
             'do nothing
         End Try

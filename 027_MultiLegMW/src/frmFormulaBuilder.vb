@@ -542,8 +542,8 @@ Public Class frmFormulaBuilder
                 End If
 
             Catch ex As Exception
-                ' Any failure while saving closes the dialog without a message.
-                Me.Close()
+                ' Any failure while saving is shown and the dialog stays open.
+                MyMessage.Show(ex.Message, MultiLegMWConstants.cNONE, MyText, CustomDialogIcons.Error)
             End Try
 
         End If
@@ -572,18 +572,21 @@ Public Class frmFormulaBuilder
 
                 MyMessage.Show(objRecords.getField(0, 1), MultiLegMWConstants.cNONE, MyText, CustomDialogIcons.Error)
                 Hide()
+                Return False
             Else
                 Dim strRecords() As String
                 ' The second record holds the formula. Fields read: 0 id, 2 name, 3 text, 4 leg
                 ' count, 13 row state, 14 back-office id.
                 strRecords = objRecords.getRecord(1)
+                strFormula = strRecords(3)
+                strFormulaName = strRecords(2)
                 txtFormula.Text = strRecords(3)
                 txtFormulaName.Text = strRecords(2)
                 cboLegs.Items.Clear()
                 Dim intRowCount As Integer
                 intRowCount = CInt(strRecords(4))
-                ' The bound is inclusive, so a count of n gives items 0 to n.
-                For j As Integer = 0 To intRowCount
+                ' The bound is inclusive, so a count of n gives items 1 to n + 1.
+                For j As Integer = 1 To intRowCount + 1
 
                     cboLegs.Items.Add(j)
 
@@ -592,6 +595,7 @@ Public Class frmFormulaBuilder
                 ' Convert.ToInt16 throws above 32767; the catch below reports that as a load
                 ' error.
                 intFormulaID = Convert.ToInt16(strRecords(0))
+                strBackOfficeId = strRecords(14)
                 BackOffice1.SetTxtBackOfficeId = strRecords(14)
             End If
 
@@ -720,7 +724,6 @@ Public Class frmFormulaBuilder
     End Sub
 
     Private Sub btnClose_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnClose.Click
-        RaiseEvent Cancel()
         Me.Close()
     End Sub
 
@@ -757,7 +760,9 @@ Public Class frmFormulaBuilder
 
     Private Sub frmFormulaBuilder_Closing(ByVal sender As Object, ByVal e As CancelEventArgs) Handles Me.Closing
         RaiseEvent Cancel()
-        RemoveHandler UserSearch.SelectionFinished, AddressOf OnSelectionFinished
+        If UserSearch IsNot Nothing Then
+            RemoveHandler UserSearch.SelectionFinished, AddressOf OnSelectionFinished
+        End If
 
     End Sub
 

@@ -31,7 +31,7 @@ Public Class ColorController
             End If
         Else
             If mObjLocalDB Is Nothing AndAlso mlngUserId > 0 Then
-                Utilities.LocalDbUtilitySQL.OpenUserSpecificDatabase(mObjLocalDB, mlngUserId, Constants.General.DATABASE_USER_SCREEN_FIELDS, False, Constants.General.DatabaseDirectory)
+                Utilities.LocalDbUtilitySQL.OpenUserSpecificDatabase(mObjLocalDB, mlngUserId, Constants.General.DATABASE_USER_SCREEN_FIELDS, False, mstrDBDir)
             ElseIf mObjLocalDB IsNot Nothing Then
                 If mObjLocalDB.State <> ConnectionState.Open Then
                     mObjLocalDB.Open()
@@ -39,8 +39,10 @@ Public Class ColorController
             End If
             ' Removing first keeps this instance's handler from being attached twice. Handlers
             ' from earlier instances stay, since each one is bound to its own instance.
-            RemoveHandler mObjLocalDB.StateChange, AddressOf StatusChange
-            AddHandler mObjLocalDB.StateChange, AddressOf StatusChange
+            If mObjLocalDB IsNot Nothing Then
+                RemoveHandler mObjLocalDB.StateChange, AddressOf StatusChange
+                AddHandler mObjLocalDB.StateChange, AddressOf StatusChange
+            End If
         End If
         Call Load()
     End Sub
@@ -83,10 +85,12 @@ Public Class ColorController
         If Not mIsZALRORO Then
             If ColorInfo.EditInfo(mcnLogin, mobjColorInfoColl) Then
                 mobjColorInfoColl = ColorInfo.GetColorInfo(mcnLogin)
+                Return True
             End If
         Else
             If ColorInfo.EditInfo(mObjLocalDB, mobjColorInfoColl) Then
                 mobjColorInfoColl = ColorInfo.GetColorInfo(mObjLocalDB)
+                Return True
             End If
         End If
     End Function

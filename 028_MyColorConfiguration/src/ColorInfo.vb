@@ -1,6 +1,7 @@
 Option Explicit On
 Option Strict On
 Imports System.Drawing
+Imports System.Globalization
 Imports System.Text
 Imports Finisar.SQLite
 
@@ -717,7 +718,7 @@ Public Class ColorInfo
         ' the family name must not contain a comma.
         objText.Append(pobjFont.FontFamily.Name)
         objText.Append(COMMA_SEPARATOR)
-        objText.Append(pobjFont.Size)
+        objText.Append(pobjFont.Size.ToString(CultureInfo.InvariantCulture))
         objText.Append(COMMA_SEPARATOR)
         ' The style is written as its integer flag value: 0 Regular, 1 Bold, 2 Italic, 4
         ' Underline, 8 Strikeout.
@@ -735,13 +736,13 @@ Public Class ColorInfo
                 pstrFontInfo <> mstrEMPTY Then
             strInfo = pstrFontInfo.Split(","c)
             ' Anything other than exactly three comma-separated parts returns Nothing. A
-            ' non-numeric size or style makes CDbl or CSng throw, and that exception reaches the
+            ' non-numeric size or style makes the conversion throw, and that exception reaches the
             ' caller.
             If strInfo.Length = 3 Then
                 Dim objStyle As FontStyle = FontStyle.Regular
-                ' Only a single stored style value is recognised. A combined value such as 3 (Bold
-                ' plus Italic) matches no branch, so the font comes back Regular. Regular is 0, so
-                ' adding one flag to it gives just that flag.
+                ' A single stored style value matches one branch below. The stored flags are then
+                ' applied as a whole, so a combined value such as 3 (Bold plus Italic) keeps both.
+                ' Regular is 0, so adding one flag to it gives just that flag.
                 If CDbl(strInfo(CInt(FontParameters.FontStyle))) = CType(FontStyle.Bold, Int32) Then
                     objStyle = CType(objStyle + FontStyle.Bold, FontStyle)
                 ElseIf CDbl(strInfo(CInt(FontParameters.FontStyle))) = CType(FontStyle.Italic, Int32) Then
@@ -751,10 +752,11 @@ Public Class ColorInfo
                 ElseIf CDbl(strInfo(CInt(FontParameters.FontStyle))) = CType(FontStyle.Underline, Int32) Then
                     objStyle = CType(objStyle + FontStyle.Underline, FontStyle)
                 End If
+                objStyle = CType(CInt(strInfo(CInt(FontParameters.FontStyle))), FontStyle)
                 ' The size is always read back as pixels, whatever unit the saved font used. A
                 ' 12-point font saved as "Arial,12,0" returns as Arial at 12 pixels.
                 objFont = New Font(strInfo(CInt(FontParameters.FontFamilyName)), _
-                                    CSng(strInfo(CInt(FontParameters.FontSize))), _
+                                    Single.Parse(strInfo(CInt(FontParameters.FontSize)), CultureInfo.InvariantCulture), _
                                     objStyle, GraphicsUnit.Pixel, CType(0, System.Byte))
                 Return objFont
             End If

@@ -108,6 +108,8 @@ Public Class ColorSettingInfo
         ''' </summary>
         Private Sub FillComparisonCondition(Optional strDefaultCondition As String = "")
 
+            cboCompareCondition.Items.Clear()
+
             cboCompareCondition.Items.Add(Constants.General.Equal)
 
             cboCompareCondition.Items.Add(Constants.General.GreatorThen)
@@ -147,6 +149,8 @@ Public Class ColorSettingInfo
         ''' outside the list and raises an exception.
         ''' </summary>
         Private Sub FillPriority(DefaultPriorty As Integer)
+
+            cboPriority.Items.Clear()
 
             ' Start from 1 to the desire collection count
             For intIndex As Integer = 0 To intCount - 1

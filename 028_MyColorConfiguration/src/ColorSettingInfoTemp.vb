@@ -37,7 +37,7 @@ Public Class ColorSettingInfoTemp
     Dim objClolrInfoCollection As ColorInfoCollection ' ub:25.11.23:ID-514 
     Private objSetColorController As ColorController 'Creaed Object to store value,?
     ''' <summary>
-    ''' SaveSettings resets this to True and sets it to False only when the description check fails.
+    ''' SaveSettings resets this to True and sets it to False when the description check or the controller call fails.
     ''' </summary>
     Public pblnColorSetValidate As Boolean = True 'Created public bool variable for sending status of reqsolve class
    
@@ -385,7 +385,7 @@ Public Class ColorSettingInfoTemp
             End If
         End If
         'ub:25.09.30:GEC-1240
-        If CalledFromUserSettings = False AndAlso objCurColorInfo Is Nothing OrElse objCurColorInfo.ID <= 0 Then
+        If objCurColorInfo Is Nothing OrElse objCurColorInfo.ID <= 0 Then
             objCurColorInfo = New ColorInfo() 'Create object of Color info class
         End If
         objCurColorInfo.Description = txtDescription.Text 'call description value get and set
@@ -400,12 +400,12 @@ Public Class ColorSettingInfoTemp
 
         fillObjectData() 'called private method from save button click
 
-        ' Every rule whose priority is at or below the new priority moves down one. For example,
-        ' rules at 1, 2 and 3 saved with a new priority 2 become 2, 3 and 3. If objCurColorInfo is
-        ' itself in the collection, it is bumped too. These shifts stay in memory even when the
+        ' Every other rule whose priority is at or after the new priority moves down one. For
+        ' example, rules at 1, 2 and 3 saved with a new priority 2 become 1, 3 and 4.
+        ' objCurColorInfo itself is not bumped. These shifts stay in memory even when the
         ' controller call below fails.
         For Each setColorInfo As ColorInfo In objClolrInfoCollection
-            If objCurColorInfo.Priority >= setColorInfo.Priority Then
+            If setColorInfo IsNot objCurColorInfo AndAlso setColorInfo.Priority >= objCurColorInfo.Priority Then
                 setColorInfo.Priority += 1
             End If
         Next
@@ -413,14 +413,15 @@ Public Class ColorSettingInfoTemp
         ' ID 0 means a new rule goes to AddInfo with the collection; any other ID goes to
         ' EditInfo.
         If objCurColorInfo.ID = 0 Then
-            ' Controller failures are only logged. pblnColorSetValidate stays True, so callers
-            ' cannot tell a failed write from a successful one.
+            ' Controller failures are logged and set pblnColorSetValidate to False.
             If Not objSetColorController.AddInfo(objCurColorInfo, objClolrInfoCollection) Then
                 Logger.WriteLog(txtDescription.Text + UiText.롮())
+                pblnColorSetValidate = False
             End If
         Else
             If Not objSetColorController.EditInfo(objCurColorInfo) Then
                 Logger.WriteLog(txtDescription.Text + UiText.렙())
+                pblnColorSetValidate = False
             End If
         End If
     End Sub
@@ -613,8 +614,9 @@ Public Class ColorSettingInfoTemp
                     If Not objSetColorController.DeleteInfo(objCurColorInfo) Then
                         Logger.WriteLog(txtDescription.Text + UiText.롵())
                     Else
-                        ' This adds the column names to the combo again and selects the first one,
+                        ' This refills the combo with the column names and selects the first one,
                         ' which reloads the form through SelectedIndexChanged.
+                        cboColumnIdentifier.Items.Clear()
                         fillColumnIdentifier() 'ub:25.11.18:DVC-1955
                     End If
                 End If

@@ -42,6 +42,7 @@ Namespace ToolTipInternals
         Private mForeColor As Integer
         Private mBackColor As Integer
         Private mTipFont As Font
+        Private mTipHfont As IntPtr
         Private mVisibleTime As Integer
         Private mDelayTime As Integer
         Private mPopupOnDemand As Boolean
@@ -66,6 +67,7 @@ Namespace ToolTipInternals
         '. SendMessage
         Private Declare Function SendMessageByLong Lib "user32.dll" Alias "SendMessageA" (hWnd As Integer, wMsg As Integer, wParam As Integer, lParam As Integer) As Integer
         Private Declare Function DestroyWindow Lib "user32.dll" (hWnd As Integer) As Integer
+        Private Declare Function DeleteObject Lib "gdi32.dll" (hObject As IntPtr) As Integer
 
         Private Declare Function ClientToScreen Lib "user32.dll" (hWnd As Integer, ByRef lpPoint As POINTAPI) As Integer
 
@@ -170,7 +172,12 @@ Namespace ToolTipInternals
             Set(value As Font)
                 mTipFont = value
                 ' The font handle goes in wParam; an lParam of 1 tells the window to redraw.
-                If mToolTipHwnd <> 0 Then SendMessageByLong(mToolTipHwnd, WM_SETFONT, mTipFont.ToHfont.ToInt32, 1)
+                If mToolTipHwnd <> 0 Then
+                    Dim oldHfont As IntPtr = mTipHfont
+                    mTipHfont = mTipFont.ToHfont
+                    SendMessageByLong(mToolTipHwnd, WM_SETFONT, mTipHfont.ToInt32, 1)
+                    If oldHfont <> IntPtr.Zero Then DeleteObject(oldHfont)
+                End If
             End Set
         End Property
 
@@ -181,7 +188,7 @@ Namespace ToolTipInternals
             Set(value As TipIconEnum)
                 mIcon = value
 
-                If mToolTipHwnd <> 0 And mTitle IsNot DBNull.Value And mIcon <> TipIconEnum.NoIcon Then SendMessageByString(mToolTipHwnd, TTM_SETTITLEA, mIcon, mTitle)
+                If mToolTipHwnd <> 0 And mTitle <> vbNullString And mIcon <> TipIconEnum.NoIcon Then SendMessageByString(mToolTipHwnd, TTM_SETTITLEA, mIcon, mTitle)
             End Set
         End Property
 
@@ -302,13 +309,11 @@ Namespace ToolTipInternals
             ' The screen point is packed into one value with y in the high word and x in the low
             ' word. For example, x = 100 and y = 50 give 50 * 65536 + 100 = 3276900 (&H320064).
             lpoint = tPoint.y * &H10000
-            lpoint = lpoint + tPoint.x
+            lpoint = lpoint + (tPoint.x And &HFFFF)
 
-            ' The width is sent only once. Afterwards the field is set to -1, so later activations
-            ' skip it and the TooltipWidth getter returns -1 until a new width is assigned.
+            ' The width is sent on each activation, so a rebuilt window also receives it.
             If mTooltipWidth > -1 Then
                 SendMessageByLong(mToolTipHwnd, TTM_SETMAXTIPWIDTH, 0, mTooltipWidth)
-                mTooltipWidth = -1
             End If
 
             Result = SendMessageByLong(mToolTipHwnd, TTM_TRACKPOSITION, 0, lpoint)
@@ -389,6 +394,9 @@ Namespace ToolTipInternals
         Friend Sub DetachAndKillTooltip()
 
             If mToolTipHwnd <> 0 Then DestroyWindow(mToolTipHwnd)
+            mToolTipHwnd = 0
+            If mTipHfont <> IntPtr.Zero Then DeleteObject(mTipHfont)
+            mTipHfont = IntPtr.Zero
         End Sub
 
     End Class

@@ -152,6 +152,7 @@ Public Class ArbitragePortfolio
     Public Function Add() As Boolean
         Try
             If mstrName.Trim <> EMPTY_STRING Then
+                ClearParamerer()
                 mstrParamNames.Add(ClassName)
                 mstrParamValues.Add(mstrName)
 
@@ -177,6 +178,7 @@ Public Class ArbitragePortfolio
 
     Public Function Delete(ByRef pstrResponse As String) As Boolean
         Try
+            ClearParamerer()
             mstrParamNames.Add(ClassID)
             mstrParamValues.Add(mintID)
 

@@ -18,6 +18,7 @@ Public Class frmPortfolio
     ''' PortfolioDataEntry read it, so it must be set before either runs.
     ''' </summary>
     Dim mpobjPortfolio As ArbitragePortfolioDetails
+    Dim mblnRecordSaved As Boolean
     ''' <summary>
     ''' The data source is stored in Portfolio.GetDataForStocks rather than on this instance, so it
     ''' must be assigned before any handler that reads that member runs.
@@ -139,7 +140,7 @@ Public Class frmPortfolio
         ' it.
         If btnEditRecord.Text = vkszSave Then
             PortfolioDataEntry()
-            ShowRecordLines(True)
+            If mblnRecordSaved Then ShowRecordLines(True)
         ElseIf btnEditRecord.Text = "Edit" Then
             ' PreEditRecord must run first, because ShowRecordLines(False) reads mpobjPortfolio.
             PreEditRecord()
@@ -163,7 +164,7 @@ Public Class frmPortfolio
             ShowRecordLines(True)
         ElseIf btnDeleteRecords.Text = "Delete" Then
             If lstPortfolioDetails.SelectedItems Is Nothing OrElse lstPortfolioDetails.SelectedItems.Count <= 0 Then
-                Throw New Exception(vkszEmptyLine)
+                MyMessage.Show(vkszEmptyLine, "", Me.Text, CustomDialogIcons.Stop)
             Else
                 If MyMessage.Show(vkszDeleteRecord, "", Me.Text, CustomDialogButtons.YesNo, CustomDialogIcons.Question) = CustomDialogResults.Yes Then
                     Try
@@ -207,13 +208,14 @@ Public Class frmPortfolio
                 mpobjPortfolio = lobjPFD
                 cboPContract.SelectedIndex = Convert.ToInt16(lobjPortfolio.FutureLeg)
             Catch ex As Exception
-                MyMessage.Show(ex.Message, "", Me.Text, CustomDialogIcons.Stop)
+                Throw
             End Try
         Else
             Throw New Exception(vkszEmptyLine)
         End If
     End Sub
     Private Sub PortfolioDataEntry()
+        mblnRecordSaved = False
         ' Every condition is evaluated because of Or. None of them can throw, so this works the
         ' same as OrElse.
         If cboPortfolios.SelectedIndex = -1 _
@@ -273,6 +275,7 @@ Public Class frmPortfolio
                         Next
                     End If
                     lstPortfolioDetails.AddListViewRows(lobjRecordHelper)
+                    mblnRecordSaved = True
                 Else
 
                     ' A new entry carries zeros for its IDs, token and row state. The row shown is
@@ -318,12 +321,13 @@ Public Class frmPortfolio
             txtSymbolIndex.Text = mpobjPortfolio.mstrSysmbolIndex
             txtWeightage.Text = mpobjPortfolio.mdblWeightage
             ' Changing optIndex.Checked here raises optSymbolIndex_CheckedChanged, which rewrites
-            ' txtSymbolIndex after it was filled above.
+            ' txtSymbolIndex after it was filled above, so it is filled again below.
             If mpobjPortfolio.mintIndexStockFlag = 2 Then
                 optIndex.Checked = True
             ElseIf mpobjPortfolio.mintIndexStockFlag = 1 Then
                 optSymbol.Checked = True
             End If
+            txtSymbolIndex.Text = mpobjPortfolio.mstrSysmbolIndex
             btnAddRecord.Visible = False
         End If
     End Sub
@@ -427,7 +431,11 @@ Public Class frmPortfolio
         ' Enter behaves like the Edit button: it saves in edit mode and otherwise starts editing
         ' the selected row.
         If e.KeyCode = Keys.Enter Then
-            EditRecord()
+            Try
+                EditRecord()
+            Catch ex As Exception
+                MyMessage.Show(ex.Message, "", Me.Text, CustomDialogIcons.Stop)
+            End Try
         End If
     End Sub
 #End Region

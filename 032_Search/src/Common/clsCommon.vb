@@ -43,6 +43,7 @@ Friend Module clsCommon
             Next
         Catch ex As Exception
             Infrastructure.Logger.WriteLog("LoadControlValues: " & ex.Message)
+            Throw
         Finally
             pobjPage.Cursor = Cursors.Default
         End Try

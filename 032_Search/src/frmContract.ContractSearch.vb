@@ -253,6 +253,8 @@ Partial Public Class frmContract
 
         Cursor = Cursors.WaitCursor
         Try
+            lvwContracts.Items.Clear()
+            btnSelect.Enabled = False
             ' A symbol is required for a search. Return still runs Finally, which restores the
             ' cursor.
             If cboSymbol.Text = Constants.Common.BLANK Then

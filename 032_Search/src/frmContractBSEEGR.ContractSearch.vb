@@ -118,7 +118,7 @@ Partial Public Class frmContractBSEEGR
                 For intCounter As Integer = Constants.General.ROW_DATA_START To intAccount - 1
                     strCMToken = pobjDS.getFieldByName(intCounter, Constants.SecurityBean.f_Id)
                     strSymbol = pobjDS.getFieldByName(intCounter, Constants.SecurityBean.f_Symbol)
-                    objTempSecurity = CType(mobjUtility.GetScript(CInt(Constants.General.EX_ZALVITRO_VALUE), mlngCMToken, CInt(Constants.General.MKT_EGR_VALUE)), Utilities.SecurityBase)
+                    objTempSecurity = CType(mobjUtility.GetScript(CInt(Constants.General.EX_ZALVITRO_VALUE), CLng(strCMToken), CInt(Constants.General.MKT_EGR_VALUE)), Utilities.SecurityBase)
                 Next intCounter
             End If
         Catch exp As Exception

@@ -217,6 +217,7 @@ Partial Public Class frmContractMCX
             dockmanger.HideAllContents()
             ' The search runs with the values just set. If it finds matches, the first one is
             ' selected and its details are loaded; if it finds none, the search panel is reset.
+            lvwContracts.Items.Clear()
             FillListView()
             If lvwContracts.Items.Count > 0 Then
                 lvwContracts.Items(0).Selected = True
@@ -267,14 +268,19 @@ Partial Public Class frmContractMCX
                                        m_strParamNames, m_strParamValues, False, Nothing)
             Catch ex As Exception
                 Logger.WriteLog(MSG_ERR_GET_DATA_FROM_SERVER + ex.Message)
+                lvwContracts.Items.Clear()
+                Cursor = Cursors.Default
+                Dim objServerError As New MyMessage
+                objServerError.Show(MSG_ERR_GET_DATA_FROM_SERVER + ex.Message, HEADER_ERROR, Me.Text, CustomDialogIcons.msError)
+                Exit Sub
             Finally
                 ' The cursor is reset before any message dialog is shown.
                 Cursor = Cursors.Default
             End Try
 
 
-            ' A reply shorter than six characters, including the empty string left when the server
-            ' call fails, makes Substring throw; the outer Catch only logs it and no dialog
+            ' A reply shorter than six characters, including an empty reply, makes Substring
+            ' throw; the outer Catch only logs it and no dialog
             ' appears.
             If strDouble.Substring(0, 1) <> ERROR_INDICATOR_VALUE AndAlso strDouble.Substring(2, 4).ToUpper <> MSG_NODATAFOUND Then
 

@@ -281,6 +281,10 @@ Partial Public Class frmContractMCXCurrency
 
 			Catch ex As Exception
 				Logger.WriteLog(My.Resources.LogFetchingContracts + ex.Message)
+				tabContractDetails.Items.Clear()
+				btnAdd.Enabled = False
+				MyMessage.Show(ex.Message, STRING_VALUE, Text, CustomDialogIcons.Error)
+				Exit Sub
 			Finally
 				Cursor = Cursors.Default
 			End Try

@@ -72,6 +72,7 @@ Public Class frmContractNSEComm
                 strResult = mobjGetDataFromServer.GetDataFromServer(NSECommContractBean.SERVLET_NAME_GET_NSECOMM_CONTRACT_DETAILS, strParamNames, strParamValues, False, Nothing)
             Catch ex As Exception
                 Infrastructure.Logger.WriteLog("frmContractNSEComm.GetContractDetails : " & ex.Message)
+                MyMessage.Show(ex.Message, "", Me.Text, CustomDialogIcons.Error)
                 GetContractDetails = False
                 Exit Function
             Finally
@@ -230,13 +231,15 @@ Public Class frmContractNSEComm
                 strResult = mobjGetDataFromServer.GetDataFromServer(NSECommContractBean.SERVLET_NAME_NSECOMM_CONTRACTS_SEARCH, strParamNames, strParamValues, False, Nothing)
             Catch ex As Exception
                 Infrastructure.Logger.WriteLog("frmContractNSEComm.FillListView : " & ex.Message)
+                lstContract.Items.Clear()
+                MyMessage.Show(ex.Message, "", Me.Text, CustomDialogIcons.Error)
+                Exit Sub
             Finally
                 Me.Cursor = Cursors.Default
             End Try
             ' An error reply starts with "E"; otherwise characters 2 to 5 are checked for
-            ' "FAIL" in any case. A reply shorter than six characters, including the empty
-            ' string left by a failed server call, makes Substring throw; the outer Catch only
-            ' logs it, so no message is shown.
+            ' "FAIL" in any case. A reply shorter than six characters makes Substring throw;
+            ' the outer Catch only logs it, so no message is shown.
             If strResult.Substring(0, 1) <> "E" AndAlso strResult.Substring(2, 4).ToUpper() <> "FAIL" Then
                 ' Splices "~ID" in front of the first "~": "A~B~C" becomes "A~ID~B~C". The
                 ' result must contain a "~", or IndexOf returns -1 and Substring throws into

@@ -178,7 +178,7 @@ Partial Public Class frmContractNseCurrency
 
     Private Sub NCCGoButtonClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NCCGoButton.Click
         Try
-            If lstContract.SelectedItems.Count < 0 Then
+            If lstContract.SelectedItems.Count = 0 Then
                 MyMessage.Show(SearchConstants.ERRORSTR8, strEmpty, Me.Text,
                                CommonDialog.CustomDialogIcons.INFORMATION)
                 Return
@@ -246,9 +246,13 @@ Partial Public Class frmContractNseCurrency
                     Constants.SchemaTypeConstants.STYPECONTRACTLIST_NSE_CUR, strParameters,
                     strValues, False, Nothing)
             Catch excp As Exception
-                ' If the server call throws, the output stays strEmpty. The Substring checks below
-                ' then throw, and the outer handler only logs the error.
+                ' If the server call throws, the error is logged and shown, the old results are
+                ' cleared and Go is disabled.
                 Logger.WriteLog(SearchConstants.SEARCHTHREADERROR & excp.Message)
+                lstContract.Items.Clear()
+                Me.NCCGoButton.Enabled = False
+                MyMessage.Show(excp.Message, strEmpty, Me.Text, CommonDialog.CustomDialogIcons.ERROR_Renamed)
+                Return
             Finally
                 Me.Cursor = Cursors.Default
             End Try
@@ -348,10 +352,12 @@ Partial Public Class frmContractNseCurrency
                 NCCResetButtonClick(Me, EventArgs.Empty)
             End If
 
-            ' The details shown at the end are fetched with plngToken as the id, which replaces
-            ' any id taken from the first match above. With a token of 0,
+            ' The details shown at the end are fetched with the id taken from the first match
+            ' above. With a token of 0, or no match, the id is cleared,
             ' FillDetailsTabWithContractInfo returns False and both panels stay visible.
-            Me.mlngId = plngToken
+            If plngToken = 0 OrElse lstContract.Items.Count = 0 Then
+                Me.mlngId = 0
+            End If
             If Me.FillDetailsTabWithContractInfo() Then
                 Me.pnlTopLevel.Visible = False
                 Me.LeftOptionPanel.Visible = False

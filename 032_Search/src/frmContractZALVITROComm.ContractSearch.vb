@@ -238,6 +238,7 @@ Partial Public Class frmContractZALVITROComm
                 GetSelectedContractDetails()
             Else
                 ClearSearchPanel()
+                dockmanger.ShowAllContents()
             End If
 
         Catch ex As Exception
@@ -281,13 +282,16 @@ Partial Public Class frmContractZALVITROComm
             strValue(4) = txtToken.Text
 
 
-            ' If the call fails, strServerData stays NULL_STRING and the checks below run on that
-            ' value.
+            ' If the call fails, the error is logged and shown, and no further checks run.
             Try
                 strServerData = objDataForStocks.GetDataFromServer(ZALVITROCommContractBean.SERVLET_NAME_BSECOMM_CONTRACTS_SEARCH, _
                             strParam, strValue, False, Nothing)
             Catch ex As Exception
                 Logger.WriteLog(My.Resources.LOG_ERROR_CONTRACT_SEARCH & ex.Message)
+                lsvContracts.Items.Clear()
+                Me.Cursor = Cursors.Default
+                MyMessage.Show(ex.Message, NULL_STRING, Me.Text, CustomDialogIcons.Information)
+                Exit Sub
             Finally
                 Me.Cursor = Cursors.Default
             End Try

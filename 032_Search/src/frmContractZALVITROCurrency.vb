@@ -145,11 +145,11 @@ Public Class frmContractZALVITROCurrency
                 Me.Cursor = Cursors.Default
             End Try
 
-            ' Same error-flag check as in FindContract, but here the message is taken from the
-            ' second character on.
+            ' Same error-flag check as in FindContract, and here too the message is taken from the
+            ' third character on.
             If lstrServer.Substring(0, 1) = Constants.General.TRUE_VALUE Then
                 Me.Cursor = Cursors.Default
-                MyMessage.Show(lstrServer.Substring(1), Constants.General.EMPTY_STRING, Me.Text, CommonDialog.CustomDialogIcons.Error)
+                MyMessage.Show(lstrServer.Substring(2), Constants.General.EMPTY_STRING, Me.Text, CommonDialog.CustomDialogIcons.Error)
                 Return False
             Else
 

@@ -491,7 +491,7 @@ Public Class frmContractZALVITRORepo
         ' list.
         If Not objScript Is Nothing Then
 
-            ctlExpiryDate.ExpiryDates = objScript.GetExpiryDates(General.EX_ZALVITRO_VALUE, General.MKT_DERIVATIVE_VALUE, txtSymbol.Text, txtInstrumentName.Text, False, False)
+            ctlExpiryDate.ExpiryDates = objScript.GetExpiryDates(General.EX_ZALVITRO_VALUE, General.MKT_REPO_VALUE, txtSymbol.Text, txtInstrumentName.Text, False, False)
 
         End If
 

@@ -36,6 +36,7 @@ Public Class frmMarketStatistics
     Private mblnIsZALRORO As Boolean
     Private mstrReceiveFunctionName As String
     Private mobjStringBuilder As StringBuilder
+    Private mblnSelectionRaised As Boolean
     ''' <summary>
     ''' Eleven slots, 0 to 10, of which only 0 to 7 are filled.
     ''' </summary>
@@ -296,13 +297,22 @@ Public Class frmMarketStatistics
     End Sub
 
     ''' <summary>
-    ''' Every close lands here, including Me.Close after a selection. The close is cancelled and the
-    ''' form is only hidden through the Close button, so the same instance is reused. Subscribers
-    ''' therefore get a second SelectionFinished with no contracts right after a successful
-    ''' selection.
+    ''' Every close lands here, including Me.Close after a selection. A user close is cancelled and
+    ''' the form is only hidden, so the same instance is reused. After a selection it is hidden
+    ''' without raising a second SelectionFinished. Closes from the parent or the application proceed.
     ''' </summary>
-    Private Sub frmSearchContracts_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
-        btnClose.PerformClick()
+    Private Sub frmSearchContracts_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.FormClosing
+        Dim objClosingArgs As FormClosingEventArgs = TryCast(e, FormClosingEventArgs)
+        If objClosingArgs IsNot Nothing AndAlso objClosingArgs.CloseReason <> CloseReason.UserClosing Then
+            Exit Sub
+        End If
+        If mblnSelectionRaised Then
+            mblnSelectionRaised = False
+            Me.txtPerChange.Text = EMPTY_STRING
+            MyBase.Hide()
+        Else
+            btnClose.PerformClick()
+        End If
         e.Cancel = True
     End Sub
 
@@ -381,6 +391,7 @@ Public Class frmMarketStatistics
                     RaiseEvent SelectionFinished(Me, args)
                     RaiseEvent SelectionFinishedOnInterface(Me, args)
                     mSelectedContracts.Clear()
+                    mblnSelectionRaised = True
                     Me.Close()
                 Else
                     CommonDialog.MyMessage.Show(MESSAGE_EQUITY_NOT_SELECTED_FROM_SEARCH, EMPTY_STRING, GUI.Constants.MY_TITLE, CommonDialog.CustomDialogIcons.MY_EXCLAMATION)
@@ -392,6 +403,7 @@ Public Class frmMarketStatistics
                     RaiseEvent SelectionFinished(Me, args)
                     RaiseEvent SelectionFinishedOnInterface(Me, args)
                     mSelectedCommittees.Clear()
+                    mblnSelectionRaised = True
                     Me.Close()
                 End If
             End If
@@ -472,9 +484,11 @@ Public Class frmMarketStatistics
     ''' </summary>
     ''' <remarks></remarks>
     Private Sub ReceiveStockData(ByVal strData As String)
-        ' CheckForIllegalCrossThreadCalls is shared, so this turns off the cross-thread check for
-        ' every control in the process, not only this list, from the first reply onward.
-        CheckForIllegalCrossThreadCalls = False
+        ' A reply arriving on another thread is passed to the UI thread before any control is touched.
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New Action(Of String)(AddressOf ReceiveStockData), strData)
+            Exit Sub
+        End If
         Me.lvwMarketStatistics.ClearObjects()
         Dim objScriptDetails As New RecordSplitter.RecordHelper(strData)
         ' ''before displaying data validate for error message

@@ -114,9 +114,11 @@ Public Class frmNSEDerSpdContract : Inherits GUI.cmpForm
                 strSearchData = mobjGetForStocks.GetDataFromServer _
                 (Constants.NSEContractBean.SERVLET_NAME_LIST_NSE_SPD_CONTRACT, strParameters, strDataValues, False, Nothing)
             Catch ex As Exception
-                ' The failure is only logged; returning False keeps callers from refilling the
+                ' The failure is logged and shown; returning False keeps callers from refilling the
                 ' detail fields.
                 Logger.WriteLog(My.Resources.StringTable.LogSearchSpdContracts() & ex.Message)
+                Cursor = Cursors.Default
+                CommonDialog.MyMessage.Show(ex.Message, My.Resources.StringTable.NoValue(), Me.Text, CommonDialog.CustomDialogIcons.Exclamation)
                 Return False
             Finally
                 Cursor = Cursors.Default
@@ -230,11 +232,15 @@ Public Class frmNSEDerSpdContract : Inherits GUI.cmpForm
             strDataValues(SearchParameters.Token) = txtToken.Text
 
             Try
-                ' A failed call is only logged here, so the checks below then run on the initial
-                ' value of strSearchData.
+                ' A failed call is logged and shown here, and the search stops without the checks
+                ' below.
                 strSearchData = mobjGetForStocks.GetDataFromServer(Constants.NSEContractBean.SERVLET_NAME_NSE_SPD_CONTRACTS_SEARCH, strParameters, strDataValues, False, Nothing)
             Catch ex As Exception
                 Logger.WriteLog(My.Resources.StringTable.LogFindServer() & ex.Message)
+                lstContract.Items.Clear()
+                Cursor = Cursors.Default
+                CommonDialog.MyMessage.Show(ex.Message, My.Resources.StringTable.NoValue(), Me.Text, CommonDialog.CustomDialogIcons.Exclamation)
+                Return
             Finally
                 Cursor = Cursors.Default
             End Try

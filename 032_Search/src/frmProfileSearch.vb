@@ -48,7 +48,11 @@ Public Class frmProfileSearch
 
                     '' Get the Messages in String
                     ''  we are passing only messages
-                    strResult = strResult.Trim().Substring(strResult.IndexOf(AccesscontrolConstants.PARAMPROFILEID))
+                    strResult = strResult.Trim()
+                    Dim intProfileIdPos As Integer = strResult.IndexOf(AccesscontrolConstants.PARAMPROFILEID)
+                    If intProfileIdPos >= 0 Then
+                        strResult = strResult.Substring(intProfileIdPos)
+                    End If
 
                     strResult = cnstNO_OF_PROFILE_OBTAINED & objRecHelper.getField(0, 2) & _
                                  cnstPROFILES_FOUND & strResult
@@ -75,6 +79,7 @@ Public Class frmProfileSearch
     Private Sub cmdDone_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdDone.Click
         ' Only single-select mode copies the list's selected rows into objSearchList here.
         If Not blnMultiSelect Then
+            objSearchList = New Collection
             SelectOneUser()
         End If
 

@@ -117,9 +117,9 @@ Partial Public Class frmSearchContracts
                     mintTableIndex = mobjUtilityScip.DTEXMKTINSTNMwise.Tables.IndexOf(mobjBusinessLogic.EMS.GetExchangeId(cboExchange.Text) & Constants.General.SCRIP_DETAILS_KEY_SEPARATOR & mobjBusinessLogic.EMS.GetMarketId(cboMarket.Text) & Constants.General.SCRIP_DETAILS_KEY_SEPARATOR & cboInstrumentName.Text.Trim.ToUpper)
                 End If
 
-                ' Retries with the key without the contract type when the first lookup returns -1
-                ' or 0. For the other exchange and market pairs this repeats the same key.
-                If (mintTableIndex <= 0) Then
+                ' Retries with the key without the contract type when the first lookup returns -1.
+                ' For the other exchange and market pairs this repeats the same key.
+                If (mintTableIndex < 0) Then
                     mintTableIndex = mobjUtilityScip.DTEXMKTINSTNMwise.Tables.IndexOf(mobjBusinessLogic.EMS.GetExchangeId(cboExchange.Text) & Constants.General.SCRIP_DETAILS_KEY_SEPARATOR & mobjBusinessLogic.EMS.GetMarketId(cboMarket.Text) & Constants.General.SCRIP_DETAILS_KEY_SEPARATOR & cboInstrumentName.Text.Trim.ToUpper)
                 End If
                 If (mintTableIndex >= 0) Then
@@ -463,6 +463,8 @@ Partial Public Class frmSearchContracts
                 End If
             End If
         Catch ex As Exception
+            Me.Cursor = Cursors.Default
+            Throw
         End Try
     End Sub
 
@@ -494,6 +496,8 @@ Partial Public Class frmSearchContracts
                 End If
             End If
         Catch ex As Exception
+            Me.Cursor = Cursors.Default
+            Throw
         End Try
     End Sub
 

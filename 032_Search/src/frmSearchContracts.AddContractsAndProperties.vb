@@ -626,7 +626,7 @@ Partial Public Class frmSearchContracts
             mintMarketId = mobjBusinessLogic.EMS.GetMarketId(Me.cboMarket.Text)
 
             Try
-                If mintMarketId = Constants.General.MKT_EQUITY_VALUE Then
+                If mintMarketId = Constants.General.MKT_EQUITY_VALUE OrElse mintMarketId = Constants.General.MKT_EGR_VALUE Then
                     AddContracts(mintExchangeId, mintMarketId, Me.cboSymbol.Text, Me.cboSeries.Text, Me.cboScriptGroup.Text, Me.cboISIN.Text)
                 ElseIf mintMarketId = Constants.General.MKT_REPO_VALUE Then
                     AddContracts(mintExchangeId, mintMarketId, Me.dctlExpiry.ExpiryDate, Me.ctlRepoContract_SS)

@@ -118,7 +118,7 @@ Partial Public Class frmSearchContracts
                     iIndexForSymbolValuesForZalvitro = mobjUtilityScip.DTEXMKTINSTNMwise.Tables.IndexOf(mobjBusinessLogic.EMS.GetExchangeId(CType(cobExchange, ComboBox).Text) & SEARCH_RESULTS_SEPARATOR & mobjBusinessLogic.EMS.GetMarketId(CType(cobMarket, ComboBox).Text) & SEARCH_RESULTS_SEPARATOR & cobSeries.Text.Trim().ToUpper)
                 End If
                 ' ZALVITRO 
-                If (iIndexForSymbolValuesForZalvitro <= 0) Then
+                If (iIndexForSymbolValuesForZalvitro < 0) Then
                     iIndexForSymbolValuesForZalvitro = mobjUtilityScip.DTEXMKTINSTNMwise.Tables.IndexOf(mobjBusinessLogic.EMS.GetExchangeId(CType(cobExchange, ComboBox).Text) & SEARCH_RESULTS_SEPARATOR & mobjBusinessLogic.EMS.GetMarketId(CType(cobMarket, ComboBox).Text) & SEARCH_RESULTS_SEPARATOR & cobSeries.Text.Trim().ToUpper)
                 End If
                 If iIndexForSymbolValuesForZalvitro >= 0 Then
@@ -457,8 +457,10 @@ Partial Public Class frmSearchContracts
 
             Case Else
 
+                Dim strInstrument As String = CStr(cobInstrument.Invoke(New Func(Of String)(Function() cobInstrument.Text)))
+
                 'Special Case for the NSE equity derivative segment
-                If cobInstrument.Text.Trim = mobjBusinessLogic.InstNameFUT _
+                If strInstrument.Trim = mobjBusinessLogic.InstNameFUT _
                 AndAlso args.iExchange = Constants.General.EX_NSE_VALUE _
                 AndAlso (args.iMarketSegment = Constants.General.MKT_DERIVATIVE_VALUE _
                 OrElse args.iMarketSegment = Constants.General.MKT_CURRENCY_VALUE) Then
@@ -468,7 +470,7 @@ Partial Public Class frmSearchContracts
                                     Constants.General.MKT_DERIVATIVE_VALUE, mobjBusinessLogic.capId, _
                                     mobjBusinessLogic.capIdCD), args.strGroup, args.strInstrumentName, _
                                     args.strCouponType, args.str5Series, args.str6Series, args.strTokenNo, _
-                                    cobInstrument.Text, NULLSTR, NULLSTR, NULLSTR, NULLSTR, args.strStrikePrice, _
+                                    strInstrument, NULLSTR, NULLSTR, NULLSTR, NULLSTR, args.strStrikePrice, _
                                     args.strOptionType, NULLSTR)
 
                 Else
@@ -476,7 +478,7 @@ Partial Public Class frmSearchContracts
                     objScripsInfo = UtilitiesHelper.UtilityScript.GetInstance.GetScripsForSearcScrip(args.iExchange, _
                                     args.iMarketSegment, args.strGroup, _
                                     args.strInstrumentName, args.strCouponType, args.str5Series, args.str6Series, _
-                                    args.strTokenNo, cobInstrument.Text, NULLSTR, NULLSTR, NULLSTR, NULLSTR, _
+                                    args.strTokenNo, strInstrument, NULLSTR, NULLSTR, NULLSTR, NULLSTR, _
                                     args.strStrikePrice, args.strOptionType, args.strExpiryDate)
                 End If
 

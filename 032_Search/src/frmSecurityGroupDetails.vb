@@ -107,6 +107,8 @@ Public Class frmSecurityGroupDetails
         ' Clearing here empties the search results and the assigned list, so a new group search
         ' drops any loaded members.
         ClearVariables()
+        mcolAssignedSecurities = Nothing
+        btnEditSecurityGroup.Enabled = False
 
         DisableSecurityPanel(False)
         txtSGName.Enabled = False
@@ -1180,8 +1182,8 @@ Public Class frmSecurityGroupDetails
         ' Each call scans the whole list box, so assign-all runs one full scan per search row.
         For lintLoopCounter As Integer = 0 To Me.lbxAssignedSecurities.Items.Count - 1
             Dim lobjSecurity As SecurityContractItem = CType(Me.lbxAssignedSecurities.Items(lintLoopCounter), SecurityContractItem)
-            ' A match is on Id alone; the market is not compared.
-            If lobjSecurity.Id = pobjSecurity.Id Then
+            ' A match needs both the same Id and the same market.
+            If lobjSecurity.Id = pobjSecurity.Id And lobjSecurity.MarketId = pobjSecurity.MarketId Then
                 lblnSecurityIsInList = True
                 Exit For
             End If

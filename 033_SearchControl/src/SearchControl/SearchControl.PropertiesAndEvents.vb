@@ -625,8 +625,8 @@ Partial Public Class SearchControl
     Property SelectedMarketId() As String
         Get
             ' Outside the designer this needs mobjUtilityEMS, which Load sets only when IsCM() is
-            ' false.
-            If DesignMode = False Then
+            ' false; until then ALL is returned, as in the designer.
+            If DesignMode = False AndAlso Not mobjUtilityEMS Is Nothing Then
                 Return mobjUtilityEMS.GetMarketId(cmbMarket.Text)
             Else
                 Return General.MKT_ALL_VALUE

@@ -419,6 +419,7 @@ Public Class CPCode
                     mstrServerResponse = mobjGetDataForStocks.GetDataFromServer(Constants.General.SERVLET_VIEW_CPCODE, larrParameterName, larrParameterValue, False, Nothing)
                 Catch ex As Exception
                     MyMessage.Show(ex.Message, NULL_STRING, mFrmParentForm.Text, CustomDialogIcons.ERROR_ICON)
+                    Exit Sub
                 End Try
                 strServerResponse = mstrServerResponse
                 ' The view response is split on "~". Section 0 holds the status, section 1 the
@@ -525,9 +526,9 @@ Public Class CPCode
         Try
             If lstSelCPCode.SelectedIndex > -1 Then
                 Dim cnt As Integer
-                For cnt = 0 To lstCPCode.Items.Count - 1
+                For cnt = lstSelCPCode.Items.Count - 1 To 0 Step -1
                     Dim strvalue As Object
-                    strvalue = lstCPCode.Items.Item(cnt)
+                    strvalue = lstSelCPCode.Items.Item(cnt)
                     ' Reaching the EMPTY_CPCODE_DEFINITION entry shows a message and stops the
                     ' loop. Removals made before it stay.
                     If Not strvalue.ToString = EMPTY_CPCODE_DEFINITION Then
@@ -630,14 +631,14 @@ Public Class CPCode
                     ' default below.
                     If Not lblDefaultCPCode.Text.Trim = NULL_STRING AndAlso Not lblDefaultCPCode.Text.Trim = lblChangeDefaultCPCode.Text.Trim Then
                         If MyMessage.Show("Are you sure you want to overwrite " + lblDefaultCPCode.Text.Trim + " with " + lblChangeDefaultCPCode.Text.Trim, STR_CONFIRMATION, NULL_STRING, CustomDialogButtons.YES_NO, CustomDialogIcons.INFORMATION_ICON) = CustomDialogResults.YES Then
+                            lblDefaultCPCode.Text = lblChangeDefaultCPCode.Text.Trim
+                        Else
                             lblChangeDefaultCPCode.Text = lblDefaultCPCode.Text.Trim
                             cboSetDefault.Focus()
-                        Else
-                            lblDefaultCPCode.Text = lblChangeDefaultCPCode.Text.Trim
                         End If
                     Else
-                        ' Answering Yes here returns without saving, and No continues to the save.
-                        If MyMessage.Show("Are you sure you want to set " + lblChangeDefaultCPCode.Text.Trim, STR_CONFIRMATION, NULL_STRING, CustomDialogButtons.YES_NO, CustomDialogIcons.INFORMATION_ICON) = CustomDialogResults.YES Then
+                        ' Answering No here returns without saving, and Yes continues to the save.
+                        If MyMessage.Show("Are you sure you want to set " + lblChangeDefaultCPCode.Text.Trim, STR_CONFIRMATION, NULL_STRING, CustomDialogButtons.YES_NO, CustomDialogIcons.INFORMATION_ICON) = CustomDialogResults.NO Then
                             cboSetDefault.Focus()
                             Exit Sub
                         End If

@@ -29,12 +29,12 @@ Module CommonUtilities
         Dim selItm = a.f.뽓()
         Dim tmpItm = a.f.뽓()
 
-        For i = 0 To lstOrderTypes.Items.Count - 1
-            If lstOrderTypes.GetItemText(lstOrderTypes.Items(i)).ToUpper = General.ORDER_TYPE_INTRADAY.ToUpper Then tmpItm = General.ORDER_TYPE_INTRADAY_VALUE
-            If lstOrderTypes.GetItemText(lstOrderTypes.Items(i)).ToUpper = General.ORDER_TYPE_DELIVERY.ToUpper Then tmpItm = General.ORDER_TYPE_DELIVERY_VALUE
-            If lstOrderTypes.GetItemText(lstOrderTypes.Items(i)).ToUpper = General.PRODUCT_TYPE_MTF.ToUpper Then tmpItm = General.PRODUCT_TYPE_MTF_VALUE
-            If lstOrderTypes.GetItemText(lstOrderTypes.Items(i)).ToUpper = General.PRODUCT_TYPE_PTST.ToUpper Then tmpItm = General.PRODUCT_TYPE_PTST_VALUE
-            If i = lstOrderTypes.Items.Count - 1 Then
+        For i = 0 To lstOrderTypes.SelectedItems.Count - 1
+            If lstOrderTypes.GetItemText(lstOrderTypes.SelectedItems(i)).ToUpper = General.ORDER_TYPE_INTRADAY.ToUpper Then tmpItm = General.ORDER_TYPE_INTRADAY_VALUE
+            If lstOrderTypes.GetItemText(lstOrderTypes.SelectedItems(i)).ToUpper = General.ORDER_TYPE_DELIVERY.ToUpper Then tmpItm = General.ORDER_TYPE_DELIVERY_VALUE
+            If lstOrderTypes.GetItemText(lstOrderTypes.SelectedItems(i)).ToUpper = General.PRODUCT_TYPE_MTF.ToUpper Then tmpItm = General.PRODUCT_TYPE_MTF_VALUE
+            If lstOrderTypes.GetItemText(lstOrderTypes.SelectedItems(i)).ToUpper = General.PRODUCT_TYPE_PTST.ToUpper Then tmpItm = General.PRODUCT_TYPE_PTST_VALUE
+            If i = lstOrderTypes.SelectedItems.Count - 1 Then
                 selItm &= tmpItm
             Else
                 selItm = selItm & tmpItm & a.f.뽬뾑()
@@ -271,9 +271,9 @@ Module CommonUtilities
             CallByName(caller, a.f.뽥뽶(), CallType.Set, Cursors.Default)
             MyMessage.Show(ex.Message, a.f.뽓(), CStr(CallByName(caller, a.f.뽬뽒(), CallType.Get)), CustomDialogIcons.Warning)
         Finally
-            ' The caller's cursor is reset late-bound on every path. A caller without that
+            ' The caller's cursor is reset late-bound on every path when there is a caller. A caller without that
             ' property makes CallByName throw here.
-            CallByName(caller, a.f.뽥뽶(), CallType.Set, Cursors.Default)
+            If caller IsNot Nothing Then CallByName(caller, a.f.뽥뽶(), CallType.Set, Cursors.Default)
         End Try
 
     End Sub

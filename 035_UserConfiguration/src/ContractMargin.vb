@@ -747,7 +747,7 @@ Public Class ContractMargin
         Me.EmptyItems(Me.Controls)
 
         ' Edit mode loads the record by Id. If the server call throws, the message is shown
-        ' and the record helper is built from an empty string.
+        ' and loading stops.
         If Not mlngId = ADD_MODE Then
             mstrColumnNames(0) = ContractMarginBean.f_Id
             mstrColumnValues(0) = mlngId
@@ -757,6 +757,8 @@ Public Class ContractMargin
                 mstrColumnNames, mstrColumnValues, False, Nothing)
             Catch ex As Exception
                 CommonDialog.MyMessage.Show(ex.Message, MY_TITLE, Me.Text, CommonDialog.CustomDialogIcons.cdiError)
+                Me.blnBlocker = False
+                Exit Sub
             End Try
             Me.mobjRecordHelper = New RecordSplitter.RecordHelper(mstrQueryString)
             mstrSegmentType = Me.mobjRecordHelper.getFieldByName(ROW_DATA_START, ContractMarginBean.f_SegmentId)
@@ -888,15 +890,16 @@ Public Class ContractMargin
             Exit Sub
         End If
         ' The value and other-margin value may have at most four decimals.
+        Dim mdblDecimalCheck As Double
         If CType(Me.txtCMValue, TextBox).Text.Trim.Contains(NUMBER_SEPERATOR) Then
-            If NumberOfDecimalPlaces(Convert.ToDouble(CType(Me.txtCMValue, TextBox).Text.Trim)) > 4 Then
+            If Not Double.TryParse(CType(Me.txtCMValue, TextBox).Text.Trim, mdblDecimalCheck) OrElse NumberOfDecimalPlaces(mdblDecimalCheck) > 4 Then
                 CommonDialog.MyMessage.Show(MSG_DECIMAL_CHECK, EMPTY_STRING, Me.mFrmParent.Text, CommonDialog.CustomDialogIcons.cdiError)
                 Me.txtCMValue.Focus()
                 Exit Sub
             End If
         End If
         If CType(Me.txtCMFIELD1, TextBox).Text.Trim.Contains(NUMBER_SEPERATOR) Then
-            If NumberOfDecimalPlaces(Convert.ToDouble(CType(Me.txtCMFIELD1, TextBox).Text.Trim)) > 4 Then
+            If Not Double.TryParse(CType(Me.txtCMFIELD1, TextBox).Text.Trim, mdblDecimalCheck) OrElse NumberOfDecimalPlaces(mdblDecimalCheck) > 4 Then
                 CommonDialog.MyMessage.Show(MSG_SPECIAL_DECIMAL_CHECK, EMPTY_STRING, Me.mFrmParent.Text, CommonDialog.CustomDialogIcons.cdiError)
                 Me.txtCMFIELD1.Focus()
                 Exit Sub
@@ -1121,6 +1124,7 @@ Public Class ContractMargin
         ' A closed search form may be disposed, so a new one is made for the next search.
         If mfrmMyUserSearch.IsDisposed Then
             mfrmMyUserSearch = New Search.frmUserSearch
+            AddHandler mfrmMyUserSearch.SelectionFinished, AddressOf UserSearchFinished
         End If
         mfrmMyUserSearch.MultiSelect = False
         mfrmMyUserSearch.Clear()
@@ -1131,6 +1135,10 @@ Public Class ContractMargin
     End Sub
 
     Private Sub btnProfileSearch_Click(ByVal Sender As System.Object, ByVal e As System.EventArgs) Handles btnProfileSearch.Click
+        If mfrmMyProfileSearch.IsDisposed Then
+            mfrmMyProfileSearch = New Search.frmProfileSearch
+            AddHandler mfrmMyProfileSearch.SelectionFinished, AddressOf ProfileSearchFinished
+        End If
         mfrmMyProfileSearch.MultiSelect = False
         mfrmMyProfileSearch.Clear()
         ' The profile search opens modeless inside the same MDI parent when this control is an
@@ -1168,10 +1176,10 @@ Public Class ContractMargin
             End If
 
         Catch ex As Exception
-            Me.mFrmParent.Parent.Cursor = Cursors.Default
+            If Not Me.mFrmParent.Parent Is Nothing Then Me.mFrmParent.Parent.Cursor = Cursors.Default
             CommonDialog.MyMessage.Show(ex.Message, MY_TITLE, Me.mFrmParent.Text, CommonDialog.CustomDialogIcons.cdiWarning)
         Finally
-            Me.mFrmParent.Parent.Cursor = Cursors.Default
+            If Not Me.mFrmParent.Parent Is Nothing Then Me.mFrmParent.Parent.Cursor = Cursors.Default
         End Try
     End Sub
 
@@ -1198,6 +1206,7 @@ Public Class ContractMargin
         Me.txtCMExpiryDate.Text = EMPTY_STRING
         Me.txtCMStrikePrice.Text = EMPTY_STRING
         Me.txtCMOptionType.Text = EMPTY_STRING
+        strToken = EMPTY_STRING
     End Sub
 
     Private Sub txtUSUserId_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtUSBackOfficeId.TextChanged

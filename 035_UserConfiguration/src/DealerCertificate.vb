@@ -555,6 +555,7 @@ Public Class DealerCertificate : Inherits GUI.cmpUserControl
                 End If
             Catch ex As Exception
                 MyMessage.Show(ex.Message, "", mfrmParent.Text, CustomDialogIcons.dlgicHand)
+                Exit Sub
             End Try
 
 
@@ -589,6 +590,7 @@ Public Class DealerCertificate : Inherits GUI.cmpUserControl
                             Else
                                 ClearScreenPriceType(Me.Controls)
                                 objRecordHelper = Nothing
+                                mlngId = 0
                                 If Not _ListDealerCertificate Is Nothing Then
 
                                 End If
@@ -644,6 +646,7 @@ Public Class DealerCertificate : Inherits GUI.cmpUserControl
         Catch ex As Exception
             MyMessage.Show(ex.Message, "", mfrmParent.Text, CustomDialogIcons.dlgicHand)
             objRecordHelper = Nothing
+            Exit Sub
         End Try
         objRecordHelper = New RecordSplitter.RecordHelper(strResponse)
     End Sub

@@ -179,7 +179,7 @@ Partial Class ListContractMargin
         Me.btnEdit.OverrideForeColor = False
         Me.btnEdit.Size = New System.Drawing.Size(56, 24)
         Me.btnEdit.TabIndex = 2
-        Me.btnEdit.Text = "&Close"
+        Me.btnEdit.Text = "Edi&t"
         '
         'btnAdd
         '

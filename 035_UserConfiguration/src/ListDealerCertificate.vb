@@ -316,6 +316,7 @@ Public Class ListDealerCertificate
                 Me.ctlSearchControl_ItemDoubleClicked(sender, e)
             End If
         Catch ex As Exception
+            Me.Cursor = System.Windows.Forms.Cursors.Default
             CommonDialog.MyMessage.Show(ex.Message, enText.ec("武"), MY_TITLE, CommonDialog.CustomDialogIcons.MY_MESSAGE_INFORMATION)
         End Try
 

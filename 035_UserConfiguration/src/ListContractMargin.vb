@@ -112,7 +112,10 @@ Public Class ListContractMargin
             Return mCallingForm
         End Get
         Set(ByVal Value As Form)
-            ' Each assignment adds a Closing handler to the form given.
+            ' The Closing handler is taken off the previous form before it is added to the form given.
+            If Not mCallingForm Is Nothing Then
+                RemoveHandler mCallingForm.Closing, AddressOf CalledForm_Closing
+            End If
             mCallingForm = Value
             If Not mCallingForm Is Nothing Then
                 AddHandler mCallingForm.Closing, AddressOf CalledForm_Closing

@@ -160,10 +160,13 @@ Public Class ListMarkToMarket
         End Get
 
         Set(ByVal Value As Form)
+            If Not mfrmCalledForm Is Nothing Then
+                RemoveHandler mfrmCalledForm.Closing, AddressOf Me.ListMarkToMarket_Closing
+            End If
             mfrmCalledForm = Value
             If Not mfrmCalledForm Is Nothing Then
-                ' Every assignment adds another handler, so assigning the same form twice runs the
-                ' closing handler twice.
+                ' The handler is taken off the previous form first, so the current form has the
+                ' closing handler once.
                 AddHandler mfrmCalledForm.Closing, AddressOf Me.ListMarkToMarket_Closing
             End If
         End Set

@@ -645,7 +645,7 @@ Partial Public Class ListRiskPreferences
                     End If
 
                 Catch ex As Exception
-                    MyMessage.Show(records.getField(NumericConstants.ZERO, NumericConstants.ONE),
+                    MyMessage.Show(If(records IsNot Nothing, records.getField(NumericConstants.ZERO, NumericConstants.ONE), ex.Message),
                                      MagicLibrary.MagicNumbers.EMPTYSTRING, GUI.Constants.MY_TITLE, NO)
                 End Try
             Else

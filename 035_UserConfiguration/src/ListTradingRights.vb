@@ -216,6 +216,12 @@ Public Class ListTradingRights
             ' change under the open editor.
             If Not mblnShowTradingRights Then
                 pnlFind.Enabled = True
+                ' A list bound to an account or profile keeps its search fields locked, as GetData
+                ' left them.
+                If mstrbackoffice Is Nothing And mstrProfileId Is Nothing Then ctlSearchControl.EnableControls(True)
+                cboProduct.Enabled = True
+                cboTrLevel.Enabled = True
+                cbotrPermission.Enabled = True
                 pnlTradingRights.BorderStyle = BorderStyle.None
                 pnlTradingRights.Dock = DockStyle.None
             Else
@@ -381,10 +387,10 @@ Public Class ListTradingRights
                 If Not selitem Is Nothing Then mstrSelectedData(TRADING_RIGHTS.TRUserLevel) = selitem.ID
                 strData = mGetDataforstock.GetDataFromServer(Constants.TradingRights.SERVLET_NAME_LIST_TRADING_RIGHT, mstrGridRecord, mstrSelectedData, False, Nothing)
                 TRSegmentHelper = New RecordHelper(strData)
-                If TRSegmentHelper.getField(0, 0) <> SUCCESS_FLAG And TRSegmentHelper.getField(0, 1) <> STR_NO_RECORD_FOUND Then
-                    ctlInheritedList.SetMessage(strData)
-                Else
+                If TRSegmentHelper.getField(0, 0) <> SUCCESS_FLAG Or TRSegmentHelper.getField(0, 1) = STR_NO_RECORD_FOUND Then
                     MyMessage.Show(TRSegmentHelper.getField(0, 1), "All", MY_TITLE, CustomDialogIcons.Error)
+                Else
+                    ctlInheritedList.SetMessage(strData)
                 End If
 
                 Cursor = Cursors.Default
@@ -393,6 +399,8 @@ Public Class ListTradingRights
             End If
         Catch ex As Exception
             MyMessage.Show(ex.Message, "All", MY_TITLE, CustomDialogIcons.Error)
+        Finally
+            Cursor = Cursors.Default
         End Try
 
     End Sub
@@ -527,8 +535,8 @@ Public Class ListTradingRights
         cboTRLevel.Items.Add(New TRItem(3, "System"))
         cboTRPermission.Items.Clear()
         cboTRPermission.Items.Add(New TRItem("All", "All Permissions"))
-        cboTRPermission.Items.Add(New TRItem(3, "Completely Blocked"))
-        cboTRPermission.Items.Add(New TRItem(1, "Completely Unblocked"))
+        cboTRPermission.Items.Add(New TRItem(1, "Completely Blocked"))
+        cboTRPermission.Items.Add(New TRItem(3, "Completely Unblocked"))
         cboTRPermission.Items.Add(New TRItem(2, "Partially Unblocked"))
 
     End Sub

@@ -172,9 +172,9 @@ Public Class ListUserConfiguration
 
                     If pdUserConfiguration IsNot Nothing Then
                         pdUserConfiguration.CallingForm = pdParentForm
-                        ' The first column must hold a number within Int16 range (-32768 to
-                        ' 32767), or Convert.ToInt16 throws.
-                        pdUserConfiguration.Id = Convert.ToInt16(ctlInheritedList.SelectedItems.Item(0).Text)
+                        ' The first column must hold a number within Integer range, or CInt
+                        ' throws.
+                        pdUserConfiguration.Id = CInt(ctlInheritedList.SelectedItems.Item(0).Text)
                         pdUserConfiguration.ListUserConfiguration = Me
                         pdUserConfiguration.SetUserConfigurationDetails()
                     End If
@@ -255,6 +255,7 @@ Public Class ListUserConfiguration
                         recordHelp = New RecordSplitter.RecordHelper((reply))
                         ' The list is refreshed only when the server reports success.
                         If Convert.ToInt16(recordHelp.getField(0, 0)) = Constants.General.SUCCESS_FLAG Then
+                            recordHelp = Nothing
                             FillListView()
                         Else
                             MyMessage.Show(recordHelp.getField(0, 1), My.Resources.Resource_UserConfig.DEFAULT_TEXT, GUI.Constants.MY_TITLE, CustomDialogIcons.Exclamation)

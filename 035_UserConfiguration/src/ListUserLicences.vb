@@ -11,6 +11,7 @@ Public Class ListUserLicences
     Private m_blnUseAcceptButton As Boolean = True
     Private m_blnUseCancelButton As Boolean = True
     Private m_blnSearchByBackOfficeId As Boolean
+    Private m_strBackOfficeId As String
 
     Public Sub Initialize()
         ctlLoginControl.LoginDetails = Utilities.UtilitiesHelper.UtilityLoginDetails.GETInstance
@@ -31,6 +32,7 @@ Public Class ListUserLicences
         Set(value As String)
             If Not ctlLoginControl Is Nothing Then
                 ctlLoginControl.SetTxtBackOfficeId = value
+                m_strBackOfficeId = value
                 ctlLoginControl.Enabled = False
                 btnClose.Enabled = False
                 ' Runs a search at once, by login, because Initialize checks radSearchByUser.
@@ -120,7 +122,7 @@ Public Class ListUserLicences
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         pnlUserControl.Visible = False
         lstListView.Visible = False
-        btnAdd.Enabled = True
+        btnAdd.Enabled = Not m_blnSearchByBackOfficeId
     End Sub
     Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
         If Not Me.ParentForm Is Nothing Then
@@ -133,7 +135,11 @@ Public Class ListUserLicences
             ctlLoginControl.SetTxtBackOfficeId = Constants.Formatting.FORMAT_NA
             ctlLoginControl.Enabled = False
         Else
-            ctlLoginControl.Enabled = True
+            If m_blnSearchByBackOfficeId Then
+                ctlLoginControl.SetTxtBackOfficeId = m_strBackOfficeId
+            Else
+                ctlLoginControl.Enabled = True
+            End If
             ' Clears any exchange/market choice left from the other mode.
             ctlUserLicenceSearchControl.DeSelectAll()
         End If

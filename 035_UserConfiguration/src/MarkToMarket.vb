@@ -423,7 +423,7 @@ Public Class MarkToMarket
             End If
             UtilityEMS.SetExchangeId(CType(cboExchange, ComboBox), strExchangeId)
             UtilityEMS.SetMarketId(CType(cboMarket, ComboBox), strMarketId)
-            cboMarket.Text = strMarketId
+            If cboMarket.SelectedIndex = -1 Then cboMarket.Text = strMarketId
             cboProduct.Text = mstrComboLevel(Convert.ToInt32(strSegmentId))
             txtCutOffPercentage.Text = CStr(Convert.ToDecimal(strCutOffPercent) / 10000)
             strWarningLevels = strWarningPercents.Split(New Char() {","c})
@@ -545,6 +545,7 @@ Public Class MarkToMarket
                     If Me.Contains(objTextBox) Then
                         Me.Controls.Remove(objTextBox)
                         mobjHashTableWarningLevelTextBoxes.Remove(strKey)
+                        objTextBox.Dispose()
                     End If
                 End If
             Next
@@ -656,7 +657,8 @@ Public Class MarkToMarket
         Dim strFields(16) As String
         Dim strValues(16) As String
         Dim strResult, strBackOfficeId, strLoginId As String
-        Dim dblCutOffPercentage As Double = Convert.ToDouble(Trim(txtCutOffPercentage.Text)) * 10000
+        Dim dblCutOffPercentage As Double = 0
+        If Trim(txtCutOffPercentage.Text) <> "" Then dblCutOffPercentage = Convert.ToDouble(Trim(txtCutOffPercentage.Text)) * 10000
         strFields(0) = Constants.MTMPercentage.f_MTMPLevel
         strValues(0) = ""
         strBackOfficeId = Trim(txtBackOfficeID.Text)
@@ -757,7 +759,7 @@ Public Class MarkToMarket
         Dim objControl As Control
         Dim strName, strCombinationMessage As String
         Dim objTextBox As GUI.cmpTextbox
-        Dim intWarningLevels(4) As Integer
+        Dim intWarningLevels(4) As Decimal
         Dim intCount As Integer = 0
         If cboCategory.SelectedIndex = -1 Then
             MyMessage.Show("", "", Me.Text, CustomDialogIcons.Information)
@@ -849,11 +851,9 @@ Public Class MarkToMarket
                                                 blnValid = False
                                                 Return blnValid
                                             End If
-                                            ' Levels are compared after Convert.ToInt32 rounds
-                                            ' them to whole numbers. Example: 2.4 and 2.2 both
-                                            ' become 2, so the order check sees them as equal
-                                            ' and lets them through.
-                                            intWarningLevels(intCount) = Convert.ToInt32(Convert.ToDecimal(objTextBox.Text.Trim()))
+                                            ' Levels are compared as decimals. Example: 2.4
+                                            ' followed by 2.2 is rejected by the order check.
+                                            intWarningLevels(intCount) = Convert.ToDecimal(objTextBox.Text.Trim())
                                             intCount = intCount + 1
                                             Exit For
                                         End If

@@ -295,9 +295,16 @@ Partial Public Class RightsLimits
         ' record.
         mblnMarketLoad = True
         _mnobjUtilClass.SetMarketId(cboTotalOrdAmt, strMarket)
-        ' The transaction type is stored as the combo's item index, so it relies on the items
-        ' staying in the same order.
-        If strTransactionType IsNot Nothing AndAlso strTransactionType <> STR_EMPTY Then cbotransactiontype.SelectedIndex = Convert.ToInt32(strTransactionType)
+        ' The transaction type is stored as the first three upper-cased letters of the item text,
+        ' so the first item whose text starts with them is selected.
+        If strTransactionType IsNot Nothing AndAlso strTransactionType <> STR_EMPTY Then
+            For intIndex As Integer = 0 To cbotransactiontype.Items.Count - 1
+                If cbotransactiontype.GetItemText(cbotransactiontype.Items(intIndex)).Trim.ToUpper.StartsWith(strTransactionType) Then
+                    cbotransactiontype.SelectedIndex = intIndex
+                    Exit For
+                End If
+            Next
+        End If
         mblnMarketLoad = False
 
         ' The combo's name minus its prefix is "RLValidTill", not "ValidTill", so this field is
@@ -362,7 +369,7 @@ Partial Public Class RightsLimits
             If pstrValue IsNot Nothing AndAlso pstrValue.Trim.Length <> 0 AndAlso CDbl(pstrValue.Trim) <> 0 Then
                 For intIndex As Integer = 0 To arrstrComminstTypeId.Length - 1
                     If pstrValue = arrstrComminstTypeId(intIndex).ToString Then
-                        strValue = arrstrComminstTypeId(intIndex)
+                        strValue = arrstrCommInstType(intIndex)
                         Exit For
                     End If
                 Next

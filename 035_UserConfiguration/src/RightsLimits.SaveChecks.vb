@@ -251,7 +251,7 @@ Partial Public Class RightsLimits : Inherits GUI.cmpUserControl
         Dim strMarketId As String
         Dim strSegmentId As String
 
-        strMarketId = mobjUtilityEMS.GetMarketId(Me.cmbMarket)
+        strMarketId = mobjUtilityEMS.GetMarketId(Me.cmbMarket.Text)
         ' This is the position of the segment in marrRightsMultipleSelectionOptions, not a stored
         ' id. It is -1 when the text is not in the list.
         strSegmentId = CStr(Array.IndexOf(marrRightsMultipleSelectionOptions, Me.cmbSegment.Text.Trim))

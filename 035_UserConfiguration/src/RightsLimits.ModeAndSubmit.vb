@@ -104,13 +104,15 @@ Partial Public Class RightsLimits
             strSplitArr(0) = Constants.RightsLimits.RLID
             strContent(0) = CStr(strCurrentMode)
 
-            ' If the call throws, the message is shown and strResponse stays BLANK. The
-            ' RecordHelper below is then built over an empty response.
+            ' If the call throws, the message is shown and the screen is closed the same way as
+            ' cancel, so nothing is loaded over an empty response.
             Try
                 strResponse = oLogin.GetDataFromServer(Constants.RightsLimits.SERVLET_NAME_PREEDIT_RIGHTSLIMITS, strSplitArr, strContent, False, Nothing)
             Catch objException As Exception
 
                 MyMessage.Show(objException.Message, MyConstants.BLANK, Me.Text, CustomDialogIcons.Information)
+                cmdCancel_Click(Me, System.EventArgs.Empty)
+                Exit Sub
 
             End Try
 

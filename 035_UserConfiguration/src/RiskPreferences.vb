@@ -246,10 +246,10 @@ Public Class RiskPreferences
 
         If Not ls_product Is Nothing Then
             If ls_product <> SGT_ALL Then
-                ' The stored product is used directly as a combo position. It equals the mProducts
-                ' position only while the combo holds every entry, and MTF and PTST are listed
+                ' The stored product is the mProducts position, so its text is selected, since the
+                ' combo may hold fewer entries: MTF and PTST are listed
                 ' only for the equity market text.
-                cboURPProduct.SelectedIndex = Convert.ToInt32(ls_product)
+                cboURPProduct.Text = mProducts(Convert.ToInt32(ls_product))
             End If
         End If
 
@@ -274,15 +274,15 @@ Public Class RiskPreferences
     Public Sub SetProductId(ByRef pcboProduct As ComboBox, ByVal pstrValue As String)
         Dim lstrProductId As String = mProducts(0)
         Try
-            ' Nothing, blank or zero selects the first entry. Non-numeric text throws in CDbl and
-            ' also leaves the first entry, since Finally always assigns lstrProductId.
-            If pstrValue Is Nothing OrElse pstrValue.Trim.Length = 0 OrElse CDbl(pstrValue.Trim) = 0 Then
+            ' Nothing, blank or zero selects the first entry. Other text selects the entry with that
+            ' name or at that mProducts position; Finally always assigns lstrProductId.
+            If pstrValue Is Nothing OrElse pstrValue.Trim.Length = 0 OrElse (IsNumeric(pstrValue.Trim) AndAlso CDbl(pstrValue.Trim) = 0) Then
                 pcboProduct.Text = lstrProductId
                 Exit Sub
             End If
 
             For indexCount As Integer = 0 To mProducts.Length - 1 Step 1
-                If pstrValue = mProducts(indexCount).ToString Then
+                If pstrValue = mProducts(indexCount).ToString OrElse pstrValue.Trim = CStr(indexCount) Then
                     lstrProductId = mProducts(indexCount)
                     Exit For
                 End If
@@ -366,6 +366,7 @@ Public Class RiskPreferences
                 lstrResult = mobjDataForStocks.GetDataFromServer(Constants.RiskPreferences.SERVLET_NAME_PREEDIT_RISKPREFERENCES, arrstrColumnName, arrstrColumnData, False, Nothing)
             Catch ex As Exception
                 MyMessage.Show(ex.Message, SGT_ALL, Me.Text)
+                Exit Sub
             End Try
             mobjRecord = New RecordSplitter.RecordHelper(lstrResult)
             PostLoad()
@@ -380,6 +381,7 @@ Public Class RiskPreferences
                     mblnPageLoad = False
                     txtUSLOGINID.Text = mobjCollection.LoginId
                     txtUSBackOfficeId.Text = mobjCollection.BackofficeId
+                    mblnPageLoad = True
                 End If
                 btnFindUser.Enabled = True
             End If
@@ -598,6 +600,9 @@ Public Class RiskPreferences
         ' product: MTF for MKT_EGR_VALUE and the select entry for the rest.
         If ((Convert.ToInt32(objUtilityEMS.GetMarketId(cboURPMarket.Text)) > (Convert.ToInt32(Constants.General.MKT_CURRENCY_VALUE))) And (Convert.ToInt32(objUtilityEMS.GetMarketId(cboURPMarket.Text)) <= Convert.ToInt32(Constants.General.MKT_ITP_VALUE))) Then
             If (Convert.ToInt32(objUtilityEMS.GetMarketId(cboURPMarket.Text)) = (Convert.ToInt32(Constants.General.MKT_EGR_VALUE))) Then
+                If Not cboURPProduct.Items.Contains(Constants.General.PRODUCT_TYPE_MTF) Then
+                    cboURPProduct.Items.Add(Constants.General.PRODUCT_TYPE_MTF)
+                End If
                 Me.cboURPProduct.Text = Constants.General.PRODUCT_TYPE_MTF
                 Me.cboURPProduct.Enabled = False
             Else
@@ -766,6 +771,7 @@ Public Class RiskPreferences
         ' A closed search form is disposed, so a new one is created before it is shown again.
         If mSearch.IsDisposed Then
             mSearch = New frmUserSearch
+            AddHandler mSearch.SelectionFinished, AddressOf ReceiveSelectedUser
         End If
         mSearch.MultiSelect = False
         mSearch.Clear()
@@ -1095,8 +1101,8 @@ Public Class RiskPreferences
         arstrColumnData = mobjRecord.getRecord(Constants.General.ROW_DATA_START)
 
         ' ReDim sets the upper bound, so each array grows by three slots. With N columns from the
-        ' record the new length is N + 3, and Length - 4 below points at N - 1, the last column
-        ' taken from the record. The three added slots stay Nothing.
+        ' record the new length is N + 3, and Length - 3 below points at N, the first added
+        ' slot. The other added slots stay Nothing.
         ReDim Preserve arstrColumnName(arstrColumnName.Length + 2)
         ReDim Preserve arstrColumnData(arstrColumnData.Length + 2)
 
@@ -1104,11 +1110,11 @@ Public Class RiskPreferences
             If Me.mintId = Constants.General.ADD_MODE Then
                 lstrResult = mobjDataForStocks.GetDataFromServer(Constants.RiskPreferences.SERVLET_NAME_ADD_RISKPREFERENCES, arstrColumnName, arstrColumnData, False, Nothing)
             Else
-                ' In edit mode the Id overwrites that last record column. The data index is
+                ' In edit mode the Id fills that first added slot. The data index is
                 ' computed from arstrColumnName.Length, which lines up because both arrays were
                 ' grown by the same amount from records of the same width.
-                arstrColumnName(arstrColumnName.Length - 4) = Constants.RiskPreferences.f_Id
-                arstrColumnData(arstrColumnName.Length - 4) = CStr(Id)
+                arstrColumnName(arstrColumnName.Length - 3) = Constants.RiskPreferences.f_Id
+                arstrColumnData(arstrColumnName.Length - 3) = CStr(Id)
                 lstrResult = mobjDataForStocks.GetDataFromServer(Constants.RiskPreferences.SERVLET_NAME_EDIT_RISKPREFERENCES, arstrColumnName, arstrColumnData, False, Nothing)
             End If
         Catch ex As Exception

@@ -315,6 +315,9 @@ Partial Public Class TradingRights
         objUserSearchForm.ShowDialog()
     End Sub
     Private Sub OnProfileSearchClicked(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        If (objProfileSearchForm.IsDisposed()) Then
+            objProfileSearchForm = New Search.frmProfileSearch
+        End If
         AddHandler objProfileSearchForm.SelectionFinished, AddressOf OnProfileSearchSelectionFinished
         objProfileSearchForm.MultiSelect = False
         objProfileSearchForm.Clear()

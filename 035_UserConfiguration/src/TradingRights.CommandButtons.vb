@@ -154,8 +154,7 @@ Partial Public Class TradingRights
         ReDim Preserve arrColumnCounter(arrColumnCounter.Length + 2)
         ReDim Preserve arrColumnData(arrColumnData.Length + 2)
 
-        ' A thrown call only shows its message; execution goes on to split whatever lstrReply
-        ' holds at that point.
+        ' A thrown call shows its message and leaves the handler without reading a reply.
         Try
             If mlngTradingRightsID = 0 Then
                 lstrReply = cmiClient.GetDataFromServer(Constants.TradingRights.SERVLET_NAME_ADD_TRADING_RIGHT, arrColumnCounter, arrColumnData, False, Nothing)
@@ -164,6 +163,7 @@ Partial Public Class TradingRights
             End If
         Catch ex As Exception
             MyMessage.Show(ex.Message, a.f.뽓(), frmTradingRights.Text, CustomDialogIcons.Exclamation)
+            Exit Sub
         End Try
 
         ' The reply is pipe-delimited. Index 0 is the success flag, index 1 the message to show,

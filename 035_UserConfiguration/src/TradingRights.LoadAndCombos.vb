@@ -174,7 +174,8 @@ Partial Public Class TradingRights
                     CType(Me.cmbProfileProduct, Control).Enabled = True
                 End If
             Catch exe As Exception
-
+                Infrastructure.Logger.WriteLog("Error in TradingRights_Load: " & exe.Message)
+                MyMessage.Show(exe.Message, UtilitiesConstants.EMPTY_STRING, Me.Text, CommonDialog.CustomDialogIcons.Error)
             End Try
         End If
     End Sub

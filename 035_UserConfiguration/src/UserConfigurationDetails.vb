@@ -297,6 +297,10 @@ Public Class UserConfigurationDetails
 #Region " Search Profile "
 
     Private Sub OnbtnProfileSearch(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnProfileSearch.Click
+        If m_frmProfileSearch.IsDisposed = True Then
+            m_frmProfileSearch = New frmProfileSearch()
+            AddHandler m_frmProfileSearch.SelectionFinished, AddressOf ProfileSearch_SelectionsFinished
+        End If
         m_frmProfileSearch.MultiSelect = False
         m_frmProfileSearch.Clear()
         ' The profile search is modeless. Under an MDI parent it joins the same MDI container,
@@ -317,6 +321,7 @@ Public Class UserConfigurationDetails
                     ' selection is used.
                     Dim foundProfile As SearchedProfile = colProfiles.Item(1)
                     txtprofile.Text = foundProfile.ProfileName
+                    txtUCPFId.Text = foundProfile.ProfileId
                 End If
             End If
         Catch exp As Exception
@@ -546,9 +551,11 @@ Public Class UserConfigurationDetails
         singleColumnNames(2) = UserConfigurationBean.f_PFId
         singleColumnValues(2) = m_sProfileId
         Try
-            ' If the request throws, sData keeps STR_SELECT and is parsed as the response.
+            ' If the request throws, the error is shown and nothing is loaded.
             sData = m_GetDataFromServer.GetDataFromServer(UserConfigurationBean.SERVLET_NAME_PREEDIT_USERCONFIGURATION, singleColumnNames, singleColumnValues, False, Nothing)
         Catch exp As Exception
+            CommonDialog.MyMessage.Show(exp.Message, STR_EMPTY_STRING, GUI.Constants.MY_TITLE, CommonDialog.CustomDialogIcons.ErrorCustomDialog)
+            Exit Sub
         End Try
         m_rhRecordHelper = New RecordHelper(sData)
         ' Any non-zero status is treated as "no stored settings". The hidden id and row state are
@@ -609,7 +616,7 @@ Public Class UserConfigurationDetails
             DisableEnableControls(False)
         ElseIf (Not m_sUserId Is Nothing AndAlso m_sUserId.Trim <> STR_SELECT) Then
             cboUserProfileLevel.Text = LEVEL_USER
-            txtUCUsId.Text = m_sId
+            txtUCUsId.Text = m_sUserId
             txtUSBackOfficeId.Text = m_sBackOfficeId
             txtUSLOGINID.Text = m_sLoginId
             pnlProfile.Visible = False

@@ -90,7 +90,7 @@ Partial Public Class UserControl1
         Dim intWidth As Integer = System.Windows.SystemParameters.WorkArea.Width
         If intWidth = k_WORKAREA_1024 Then
             If IO.File.Exists(_outputFolder & g_Configuration & _outputSubfolder & k_QUICKACCESS_INI_LOWRES & intWidth.ToString() & k_INI_EXTENSION) = True Then
-                IO.File.Delete(_outputFolder & g_Configuration & _outputSubfolder & k_QUICKACCESSRIBBON_INI_LOWRES & intWidth.ToString() & k_INI_EXTENSION)
+                IO.File.Delete(_outputFolder & g_Configuration & _outputSubfolder & k_QUICKACCESS_INI_LOWRES & intWidth.ToString() & k_INI_EXTENSION)
             End If
 
             ' This constructor creates or overwrites the file, so older content is replaced. The
@@ -100,7 +100,7 @@ Partial Public Class UserControl1
             wrQuick.Close()
         Else
             If IO.File.Exists(_outputFolder & g_Configuration & _outputSubfolder & k_QUICKACCESS_INI) = True Then
-                IO.File.Delete(_outputFolder & g_Configuration & _outputSubfolder & k_QUICKACCESSRIBBON_INI)
+                IO.File.Delete(_outputFolder & g_Configuration & _outputSubfolder & k_QUICKACCESS_INI)
             End If
 
             Dim wrQuick As StreamWriter = New StreamWriter(_outputFolder & g_Configuration & _outputSubfolder & k_QUICKACCESS_INI)
@@ -123,6 +123,7 @@ Partial Public Class UserControl1
             Exit Sub
         End If
         Dim str As StreamReader = New StreamReader(stpath)
+        Try
         item = str.ReadLine()
 
 
@@ -221,7 +222,9 @@ Partial Public Class UserControl1
             End If
             item = str.ReadLine()
         Loop
+        Finally
         str.Close()
+        End Try
     End Sub
     ''' <summary>
     ''' Checks each child of ElementMenuItem by its own Name. A RibbonApplicationMenuItem that does

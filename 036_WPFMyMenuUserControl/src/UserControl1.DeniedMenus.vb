@@ -442,7 +442,6 @@ Partial Public Class UserControl1
                         Exit For
                     End If
                 Next
-                Exit For
             End If
         Next am
 
@@ -472,7 +471,6 @@ Partial Public Class UserControl1
                         Exit For
                     End If
                 Next
-                Exit For
             End If
         Next ao
 
@@ -502,7 +500,6 @@ Partial Public Class UserControl1
                         Exit For
                     End If
                 Next
-                Exit For
             End If
         Next aq
 
@@ -532,7 +529,6 @@ Partial Public Class UserControl1
                         Exit For
                     End If
                 Next
-                Exit For
             End If
         Next at
 
@@ -562,7 +558,6 @@ Partial Public Class UserControl1
                         Exit For
                     End If
                 Next
-                Exit For
             End If
         Next av
 
@@ -593,7 +588,6 @@ Partial Public Class UserControl1
                         Exit For
                     End If
                 Next
-                Exit For
             End If
         Next ax
 

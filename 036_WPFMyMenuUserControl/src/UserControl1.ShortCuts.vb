@@ -198,8 +198,7 @@ Partial Public Class UserControl1
                 ' The value goes into the format unchanged: unlike the first pass, it is not
                 ' wrapped in OpenCurlyBrace and CloseCurlyBrace, and its Comma and UnderScore are
                 ' not replaced. RbtnOthersInsertElementsApplicationMenu and
-                ' RbtnOthersUtilitiesApplicationMenu are not visited here, so their items keep the
-                ' headers they were given on the first pass.
+                ' RbtnOthersUtilitiesApplicationMenu are visited here as well.
                 For Each objEntry As DictionaryEntry In pobjMenuColl
 
                     For intFileCounter As Integer = 0 To CType(Me.RbtnApplicationMenu, RibbonApplicationMenu).Items.Count - 1
@@ -314,6 +313,18 @@ Partial Public Class UserControl1
                     For intFileCounter As Integer = 0 To CType(Me.RbtnOutlookUtilitiesApplicationMenu, RibbonApplicationMenu).Items.Count - 1
 
                         Dim objFile As Object = CType(Me.RbtnOutlookUtilitiesApplicationMenu, RibbonApplicationMenu).Items(intFileCounter)
+                        If objEntry.Key.ToString() = CType(objFile, Control).Uid.ToString() Then CType(objFile, RibbonApplicationMenuItem).Header = String.Format(strHeaderText, CType(objFile, RibbonApplicationMenuItem).Header.ToString().Substring(0, _selectedTabIndex), objEntry.Value.ToString())
+                    Next
+
+                    For intFileCounter As Integer = 0 To CType(Me.RbtnOthersInsertElementsApplicationMenu, RibbonApplicationMenu).Items.Count - 1
+
+                        Dim objFile As Object = CType(Me.RbtnOthersInsertElementsApplicationMenu, RibbonApplicationMenu).Items(intFileCounter)
+                        If objEntry.Key.ToString() = CType(objFile, Control).Uid.ToString() Then CType(objFile, RibbonApplicationMenuItem).Header = String.Format(strHeaderText, CType(objFile, RibbonApplicationMenuItem).Header.ToString().Substring(0, _selectedTabIndex), objEntry.Value.ToString())
+                    Next
+
+                    For intFileCounter As Integer = 0 To CType(Me.RbtnOthersUtilitiesApplicationMenu, RibbonApplicationMenu).Items.Count - 1
+
+                        Dim objFile As Object = CType(Me.RbtnOthersUtilitiesApplicationMenu, RibbonApplicationMenu).Items(intFileCounter)
                         If objEntry.Key.ToString() = CType(objFile, Control).Uid.ToString() Then CType(objFile, RibbonApplicationMenuItem).Header = String.Format(strHeaderText, CType(objFile, RibbonApplicationMenuItem).Header.ToString().Substring(0, _selectedTabIndex), objEntry.Value.ToString())
                     Next
 

@@ -75,12 +75,10 @@ Partial Public Class UserControl1
                 ' Separators are kept out of the late-bound submenu lookup below.
                 If Not ribbonControl.GetType Is GetType(RibbonSeparator) Then
                     For inm As Integer = 0 To ribbonControl.RibbonApplicationMenuItem.Count - 1
-                        If ribbonControl.GetType Is GetType(RibbonApplicationMenuItem) Then
-                            Dim rtn As RibbonApplicationMenuItem = ribbonControl.RibbonApplicationMenuItem(inm)
-                            If rtn.Name.Trim.ToUpper = $"{nameof(BTN_NAV_TABLES1).ToUpper}{e(1).Trim.ToUpper}" Then
-                                rtn.Visibility = Visibility.Collapsed
-                                Exit Sub
-                            End If
+                        Dim rtn As RibbonApplicationMenuItem = ribbonControl.RibbonApplicationMenuItem(inm)
+                        If rtn.Name.Trim.ToUpper = $"{nameof(BTN_NAV_TABLES1).ToUpper}{e(1).Trim.ToUpper}" Then
+                            rtn.Visibility = Visibility.Collapsed
+                            Exit Sub
                         End If
                     Next
                 End If

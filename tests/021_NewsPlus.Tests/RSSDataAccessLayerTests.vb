@@ -48,4 +48,23 @@ Public Class RSSDataAccessLayerTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' A time given as a DateTime is written and matched in the stored text form, in an update's
+    ''' values and in a select's conditions alike.
+    ''' </summary>
+    <Fact>
+    Public Sub UpdatesAndFindsAnItemByItsTime()
+        Dim feedId As Integer = New Random().Next(100000, 999999)
+        Dim url As String = "http://127.0.0.1/news/" & Guid.NewGuid().ToString()
+        Dim moved As New DateTime(2023, 3, 4, 16, 5, 9)
+        Try
+            Assert.True(RSSDataAccessLayer.InsertDataIntoTable("ItemMaster", List("RSSID", "TITLE", "URL", "LastUpdateTime"), List(feedId, "Index up", url, New DateTime(2023, 1, 2, 9, 30, 0))))
+            Assert.True(RSSDataAccessLayer.UpdateDataIntoTable("ItemMaster", List("LastUpdateTime"), List(moved), List("URL"), List(url)))
+            Dim items As DataTable = RSSDataAccessLayer.SelectDataFromTable("ItemMaster", Nothing, List("RSSID", "LastUpdateTime"), List(feedId, moved))
+            Assert.Equal(url, CStr(items.Rows.Cast(Of DataRow).Single()("URL")))
+        Finally
+            RSSDataAccessLayer.DeleteRecords("ItemMaster", List("RSSID"), List(feedId))
+        End Try
+    End Sub
+
 End Class

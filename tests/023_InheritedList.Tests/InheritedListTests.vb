@@ -30,6 +30,45 @@ Public Class InheritedListTests
         End Using
     End Sub
 
+    ' A colour rule of the list's form colours the rows it matches, also when its priority
+    ' lies past the number of rules (one rule with priority 3).
+    <Fact>
+    Public Sub ColourRuleWithAHighPriorityColoursTheMatchingRow()
+        Const llngUser As Long = 987657
+        Dim lstrTemplate As String = Constants.General.DATABASE_USER_SCREEN_FIELDS
+        Dim lobjTemplate As Finisar.SQLite.SQLiteConnection = Nothing
+        Try
+            Assert.True(Utilities.LocalDbUtility.OpenDatabase(lobjTemplate, lstrTemplate, True))
+            Using lobjCommand As Finisar.SQLite.SQLiteCommand = lobjTemplate.CreateCommand()
+                lobjCommand.CommandText = "CREATE TABLE FormMaster (FormId INTEGER, FormName TEXT, Description TEXT); " &
+                    "CREATE TABLE ColorSettings (ID INTEGER, FormId TEXT, Description TEXT, ColumnIdentifier TEXT, CompareValue TEXT, " &
+                    "ComparisonCondition TEXT, BackColor TEXT, ForeColor TEXT, Font TEXT, ControlName TEXT, Priority INTEGER, " &
+                    "ColumnId TEXT, ShowInfo TEXT, IsListView TEXT); " &
+                    "INSERT INTO FormMaster VALUES (5, 'frmOrders', 'Order book')"
+                lobjCommand.ExecuteNonQuery()
+            End Using
+            lobjTemplate.Close()
+            Dim lobjRule As New MyColorConfiguration.ColorInfo With {.FormId = 5, .Description = "Acc", .ColumnIdentifier = "SYMBOL",
+                .CompareValue = "ACC", .ComparisonCondition = "=", .BackColor = Drawing.Color.Red, .ForeColor = Drawing.Color.White,
+                .Font = Control.DefaultFont, .ControlName = "lvwOrders", .Priority = 3, .IsListView = True}
+            Assert.True(New MyColorConfiguration.ColorController(llngUser).AddInfo(lobjRule, New MyColorConfiguration.ColorInfoCollection))
+            InheritedList.InheritedList.ListColorController = New MyColorConfiguration.ColorController(llngUser)
+
+            Using lobjForm As New Form With {.Name = "frmOrders"}, lobjList As New InheritedList.InheritedList
+                lobjForm.Controls.Add(lobjList)
+                lobjForm.Show()
+                lobjList.SetMessage(REPLY)
+                Assert.Equal(Drawing.Color.Red.ToArgb, lobjList.Items(1).SubItems(0).BackColor.ToArgb)
+                Assert.NotEqual(Drawing.Color.Red.ToArgb, lobjList.Items(0).SubItems(0).BackColor.ToArgb)
+            End Using
+        Finally
+            InheritedList.InheritedList.ListColorController = Nothing
+            If lobjTemplate IsNot Nothing Then lobjTemplate.Close()
+            IO.File.Delete(IO.Path.Combine(Application.StartupPath, lstrTemplate & ".db"))
+            IO.Directory.Delete(IO.Path.Combine(Application.StartupPath, llngUser.ToString()), True)
+        End Try
+    End Sub
+
     ' The fast list (the order, trade and position books) makes its columns from the reply,
     ' compiles its row type from the column names and shows the rows' values in the cells.
     <Fact>

@@ -54,4 +54,36 @@ Public Class ColorControllerTests
         End Try
     End Sub
 
+    ' A rule's bold italic font of 9.5 pixels, saved under a culture that writes a decimal comma,
+    ' comes back from the colour settings table with both styles and its size.
+    <Fact>
+    Public Sub BoldItalicFractionalFontIsReadBackUnderCommaCulture()
+        Const lstrDatabase As String = "ColourFontTest"
+        Dim lobjDb As SQLiteConnection = Nothing
+        Dim lobjCulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Try
+            Assert.True(LocalDbUtility.OpenDatabase(lobjDb, lstrDatabase, True))
+            Using lobjCommand As SQLiteCommand = lobjDb.CreateCommand()
+                lobjCommand.CommandText = "CREATE TABLE ColorSettings (ID INTEGER, FormId TEXT, Description TEXT, ColumnIdentifier TEXT, CompareValue TEXT, " & _
+                    "ComparisonCondition TEXT, BackColor TEXT, ForeColor TEXT, Font TEXT, ControlName TEXT, Priority INTEGER, " & _
+                    "ColumnId TEXT, ShowInfo TEXT, IsListView TEXT)"
+                lobjCommand.ExecuteNonQuery()
+            End Using
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+            Dim lobjInfo As New ColorInfo With {.FormId = 5, .Description = "Sells", .ColumnIdentifier = "Side",
+                .CompareValue = "SELL", .ComparisonCondition = Constants.General.EQUAL, .ControlName = "lvwOrders", .Priority = 1,
+                .Font = New Font(SystemFonts.DefaultFont.FontFamily, 9.5F, FontStyle.Bold Or FontStyle.Italic, GraphicsUnit.Pixel)}
+            Assert.True(ColorInfo.AddInfo(lobjDb, lobjInfo, New ColorInfoCollection()))
+
+            Dim lobjFont As Font = CType(ColorInfo.GetColorInfo(lobjDb)(0), ColorInfo).Font
+            Assert.NotNull(lobjFont)
+            Assert.Equal(FontStyle.Bold Or FontStyle.Italic, lobjFont.Style)
+            Assert.Equal(9.5F, lobjFont.Size)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = lobjCulture
+            If lobjDb IsNot Nothing Then lobjDb.Close()
+            File.Delete(Path.Combine(Application.StartupPath, lstrDatabase & ".db"))
+        End Try
+    End Sub
+
 End Class

@@ -57,4 +57,42 @@ Public Class LocalMarketWatchTests
             If Directory.Exists(lstrUserFolder) Then Directory.Delete(lstrUserFolder, True)
         End Try
     End Sub
+
+    ' Opens a fresh copy of the user's database with the shipped schema, runs the case, and
+    ' removes the files again.
+    Private Shared Sub WithWatchDatabase(ByVal plngUser As Long, ByVal pobjCase As Action(Of SQLiteConnection))
+        Dim lstrName As String = Constants.General.DATABASE_USER_SCREEN_FIELDS
+        Dim lobjTemplate As SQLiteConnection = Nothing
+        Dim lobjConnection As SQLiteConnection = Nothing
+        Try
+            Assert.True(LocalDbUtility.OpenDatabase(lobjTemplate, lstrName, True))
+            Using lobjCommand As SQLiteCommand = lobjTemplate.CreateCommand()
+                lobjCommand.CommandText = File.ReadAllText(Path.Combine(Path.GetDirectoryName(GetType(MarketWatch).Assembly.Location), "LocalMarketWatch.sql"))
+                lobjCommand.ExecuteNonQuery()
+            End Using
+            lobjTemplate.Close()
+            Assert.True(LocalDbUtility.OpenUserSpecificDatabase(lobjConnection, plngUser, lstrName))
+            pobjCase(lobjConnection)
+        Finally
+            If lobjTemplate IsNot Nothing Then lobjTemplate.Close()
+            If lobjConnection IsNot Nothing Then lobjConnection.Close()
+            For Each lstrFile As String In {lstrName, Constants.General.DATABASE_SCREENS}
+                File.Delete(Path.Combine(Application.StartupPath, lstrFile & ".db"))
+            Next
+            Dim lstrUserFolder As String = Path.Combine(Application.StartupPath, CStr(plngUser))
+            If Directory.Exists(lstrUserFolder) Then Directory.Delete(lstrUserFolder, True)
+        End Try
+    End Sub
+
+    ' A renamed watch list is stored under its new name and is listed among the user's lists.
+    <Fact>
+    Public Sub RenamedMarketWatchIsListedUnderItsNewNameForItsUser()
+        WithWatchDatabase(424244, Sub(pobjConnection)
+                                      Dim lobjWatch As New MarketWatch With {.Name = "SPREAD", .UserId = 424244, .NoOfLegs = 2}
+                                      Assert.True(MarketWatch.AddMarketWatch(pobjConnection, lobjWatch))
+                                      lobjWatch.Name = "CALENDAR"
+                                      Assert.True(MarketWatch.EditMarketWatch(pobjConnection, lobjWatch))
+                                      Assert.Equal("CALENDAR", MarketWatch.GetMarketWatches(pobjConnection, 424244)(lobjWatch.Id).Name)
+                                  End Sub)
+    End Sub
 End Class

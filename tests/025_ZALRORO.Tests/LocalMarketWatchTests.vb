@@ -95,4 +95,23 @@ Public Class LocalMarketWatchTests
                                       Assert.Equal("CALENDAR", MarketWatch.GetMarketWatches(pobjConnection, 424244)(lobjWatch.Id).Name)
                                   End Sub)
     End Sub
+
+    ' Once the list's last row is deleted and the tokens saved, the row layout holds no rows.
+    <Fact>
+    Public Sub RowLayoutIsEmptyAfterTheLastRowIsDeleted()
+        WithWatchDatabase(424245, Sub(pobjConnection)
+                                      Dim lobjWatch As New MarketWatch With {.Name = "PAIR", .UserId = 424245, .NoOfLegs = 2}
+                                      Assert.True(MarketWatch.AddMarketWatch(pobjConnection, lobjWatch))
+                                      Dim lobjController As New MarketWatchController(424245, pobjConnection, lobjWatch.Id)
+                                      Dim lobjToken As MarketWatchToken = Token(0, 0, 500)
+                                      lobjToken.MarketWatchId = lobjWatch.Id
+                                      lobjController.MarketWatchTokens = New MarketWatchTokensCollection From {lobjToken}
+                                      Assert.True(lobjController.SaveMarketWatchTokens())
+                                      Assert.Single(lobjController.MWTokensRowWise)
+                                      Assert.True(lobjController.DeleteMarketWatchRow(lobjWatch.Id, 0))
+                                      lobjController.MarketWatchTokens = New MarketWatchTokensCollection
+                                      lobjController.SaveMarketWatchTokens()
+                                      Assert.Empty(lobjController.MWTokensRowWise)
+                                  End Sub)
+    End Sub
 End Class

@@ -114,4 +114,17 @@ Public Class LocalMarketWatchTests
                                       Assert.Empty(lobjController.MWTokensRowWise)
                                   End Sub)
     End Sub
+
+    ' A saved column moved to another position keeps that position when the fields are saved again.
+    <Fact>
+    Public Sub MovedColumnKeepsItsNewPositionWhenSavedAgain()
+        WithWatchDatabase(424246, Sub(pobjConnection)
+                                      Dim lobjField As New MarketWatchField With {.MarketWatchId = 7, .FieldId = 12, .Selected = True}
+                                      Dim lobjFields As New MarketWatchFieldsCollection From {lobjField}
+                                      Assert.True(MarketWatchField.AddFields(pobjConnection, lobjFields, True))
+                                      lobjField.Position = 9
+                                      Assert.True(MarketWatchField.EditFields(pobjConnection, lobjFields))
+                                      Assert.Equal(9, MarketWatchField.GetFields(pobjConnection, 7, Nothing)(0, 12).Position)
+                                  End Sub)
+    End Sub
 End Class

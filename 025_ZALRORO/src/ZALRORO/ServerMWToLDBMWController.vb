@@ -115,11 +115,13 @@ Public Class ServerMWToLDBMWController
         Dim blnSuccess As Boolean = False
         Dim blnMWIdentity As Integer = 0
 
-        ' Fresh collections for each call, so columns and tokens from an earlier import are not
-        ' written again.
+        ' Fresh collections and no watch for each call, so the watch, columns and tokens from an
+        ' earlier import are not written again.
         LDBMWFieldCollection = New MarketWatchFieldsCollection
 
         LDBMWTokenCollection = New MarketWatchTokensCollection
+
+        LDBMWObject = Nothing
 
         LDBMWID = pintMarketWatchID
 

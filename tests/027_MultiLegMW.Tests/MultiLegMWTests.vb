@@ -44,6 +44,19 @@ Public Class MultiLegMWTests
         Next
     End Sub
 
+    ' The market watch's formula columns walk the stored postfix list again: with a row's context,
+    ' or with the values its caller set on the variables. A negative divisor still divides.
+    <Fact>
+    Public Sub EvaluateExprTakesContextOrSetValues()
+        Dim lobjEvaluator As New Evaluator(New String() {"0~LTP" & Symbols.DIV_OPERATOR & "1~LTP"})
+        Dim lobjPostFix As ArrayList = lobjEvaluator.PostFixElements(0)
+        Assert.Equal(-2.5, lobjEvaluator.EvaluateExpr(lobjPostFix, Context("0~LTP", "10", "1~LTP", "-4")).DoubleValue, 6)
+
+        CType(lobjPostFix(0), Element).DoubleValue = 9
+        CType(lobjPostFix(1), Element).DoubleValue = 3
+        Assert.Equal(3.0, lobjEvaluator.EvaluateExpr(lobjPostFix).DoubleValue, 6)
+    End Sub
+
     ' Black-Scholes: spot 100, strike 100, 5 % interest, no dividend, 20 % volatility, one year.
     <Fact>
     Public Sub OptionCalculatorPricesKnownInputs()

@@ -39,6 +39,23 @@ Public Class PortfolioTests
         Assert.Contains("The weightage can't be more than 100.", lobjMessages(0))
     End Sub
 
+    ' Choosing a portfolio selects the contract it was saved with ("Next", saved as 3).
+    <Fact>
+    Public Sub PortfolioSelectsItsSavedContract()
+        Dim lobjTimer As New Timer With {.Interval = 50}
+        AddHandler lobjTimer.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(f) f.Visible AndAlso f.Modal).ToList().ForEach(Sub(f) f.Close())
+        lobjTimer.Start()
+        Using lobjForm As New frmPortfolio(Nothing)
+            lobjForm.Show()
+            Application.DoEvents()
+            Dim lobjPortfolios As ComboBox = CType(Find(lobjForm, "cboPortfolios"), ComboBox)
+            lobjPortfolios.Items.Add(New ArbitragePortfolio(7, "Nifty pair", 3))
+            lobjPortfolios.SelectedIndex = 0
+            Assert.Equal(2, CType(Find(lobjForm, "cboPContract"), ComboBox).SelectedIndex)
+        End Using
+        lobjTimer.Dispose()
+    End Sub
+
     Private Shared Function Find(ByVal pobjForm As Form, ByVal pstrName As String) As Control
         Return pobjForm.Controls.Find(pstrName, True)(0)
     End Function

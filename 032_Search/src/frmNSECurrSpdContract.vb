@@ -307,6 +307,9 @@ Public Class frmNSECurrSpdContract
 
                 Logger.WriteLog("Error while fetching currency expiry dates from" & _
                                 "the server." & ex.Message)
+                lstContract.Items.Clear()
+                MyMessage.Show(ex.Message, "", Me.Text, CommonDialog.CustomDialogIcons.Error_)
+                Exit Sub
 
             Finally
                 Cursor = Cursors.Default
@@ -314,8 +317,7 @@ Public Class frmNSECurrSpdContract
 
             ' The first character is checked for the message tag and characters 2 to 5,
             ' upper-cased, for the no-record marker. A reply shorter than 6 characters without the
-            ' tag, or the empty string left when the server call threw, makes Substring throw; the
-            ' outer Catch only logs that.
+            ' tag makes Substring throw; the outer Catch only logs that.
             If strResult.Substring(0, 1) <> Constants.General.MESSAGE_TAG AndAlso strResult.Substring(2, 4).ToUpper() <> Constants.General.NO_RECORD_FOUND Then
 
                Dim strComplete As String

@@ -85,4 +85,18 @@ Public Class SearchTests
         End Try
     End Sub
 
+    ' The market statistics search opened inside the main window hides itself when the user closes
+    ' it, but lets the main window close.
+    <Fact>
+    Public Sub TheMainWindowClosesOverAnOpenMarketStatisticsSearch()
+        Search.frmMarketStatistics.BusinessLogic = BusinessLogic.GetInstance()
+        Using lobjMain As New Form With {.IsMdiContainer = True}, lobjStatistics As New Search.frmMarketStatistics
+            lobjMain.Show()
+            lobjStatistics.MdiParent = lobjMain
+            lobjStatistics.Show()
+            lobjMain.Close()
+            Assert.False(lobjMain.Visible)
+        End Using
+    End Sub
+
 End Class

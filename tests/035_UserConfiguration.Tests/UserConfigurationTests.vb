@@ -173,6 +173,18 @@ Public Class UserConfigurationTests
         End Using
     End Sub
 
+    ' A list locked to one user keeps Add off when its licence panel is cancelled.
+    <Fact>
+    Public Sub CancelKeepsTheListLockedToItsUser()
+        InitializeEMS()
+        Using lobjServer As New StandInServer(), lobjHost As New Form()
+            Dim lobjList As UserConfiguration.ListUserLicences = OpenLicences(lobjHost)
+            MessagesOf(lobjHost, Sub() lobjList.BackOfficeId = "DEALER1")
+            MessagesOf(lobjHost, Sub() Find(Of Button)(lobjList, "btnCancel").PerformClick())
+            Assert.False(Find(Of Button)(lobjList, "btnAdd").Enabled)
+        End Using
+    End Sub
+
     Private Shared Function OpenLicences(ByVal pobjHost As Form) As UserConfiguration.ListUserLicences
         Dim lobjList As New UserConfiguration.ListUserLicences()
         pobjHost.Controls.Add(lobjList)

@@ -16,46 +16,27 @@ Public Class LocalMarketWatchTests
     ' row and leg. The user's database is the template with the shipped schema, as the screens copy it.
     <Fact>
     Public Sub MarketWatchSavedThroughTheControllerIsReadBackWithItsTokens()
-        Const llngUser As Long = 424243
-        Dim lstrName As String = Constants.General.DATABASE_USER_SCREEN_FIELDS
-        Dim lstrUserFolder As String = Path.Combine(Application.StartupPath, CStr(llngUser))
-        Dim lobjTemplate As SQLiteConnection = Nothing
-        Dim lobjConnection As SQLiteConnection = Nothing
-        Try
-            Assert.True(LocalDbUtility.OpenDatabase(lobjTemplate, lstrName, True))
-            Using lobjCommand As SQLiteCommand = lobjTemplate.CreateCommand()
-                lobjCommand.CommandText = File.ReadAllText(Path.Combine(Path.GetDirectoryName(GetType(MarketWatch).Assembly.Location), "LocalMarketWatch.sql"))
-                lobjCommand.ExecuteNonQuery()
-            End Using
-            lobjTemplate.Close()
-            Assert.True(LocalDbUtility.OpenUserSpecificDatabase(lobjConnection, llngUser, lstrName))
-            Dim lobjWatch As New MarketWatch With {.Name = "SPREAD", .UserId = CInt(llngUser), .NoOfLegs = 2}
-            Assert.True(MarketWatch.AddMarketWatch(lobjConnection, lobjWatch))
+        WithWatchDatabase(424243, Sub(pobjConnection)
+                                      Dim lobjWatch As New MarketWatch With {.Name = "SPREAD", .UserId = 424243, .NoOfLegs = 2}
+                                      Assert.True(MarketWatch.AddMarketWatch(pobjConnection, lobjWatch))
 
-            Dim lobjController As New MarketWatchController(llngUser, lobjConnection, lobjWatch.Id)
-            Dim lobjTokens As New MarketWatchTokensCollection
-            For Each lobjToken As MarketWatchToken In {Token(0, 0, 500), Token(0, 1, 600), Token(1, 0, 700)}
-                lobjToken.MarketWatchId = lobjWatch.Id
-                lobjTokens.Add(lobjToken)
-            Next
-            lobjController.MarketWatchTokens = lobjTokens
-            Assert.True(lobjController.SaveMarketWatchTokens())
+                                      Dim lobjController As New MarketWatchController(424243, pobjConnection, lobjWatch.Id)
+                                      Dim lobjTokens As New MarketWatchTokensCollection
+                                      For Each lobjToken As MarketWatchToken In {Token(0, 0, 500), Token(0, 1, 600), Token(1, 0, 700)}
+                                          lobjToken.MarketWatchId = lobjWatch.Id
+                                          lobjTokens.Add(lobjToken)
+                                      Next
+                                      lobjController.MarketWatchTokens = lobjTokens
+                                      Assert.True(lobjController.SaveMarketWatchTokens())
 
-            Dim lobjReadBack As New MarketWatchController(llngUser, lobjConnection, lobjWatch.Id)
-            Assert.Equal("SPREAD", lobjReadBack.MarketWatch.Name)
-            Assert.Equal(3, lobjReadBack.MarketWatchTokens.Count)
-            Assert.Equal(500, lobjReadBack.MWTokensRowWise(0)(0).Token)
-            Assert.Equal(600, lobjReadBack.MWTokensRowWise(0)(1).Token)
-            Assert.Equal(700, lobjReadBack.MWTokensRowWise(1)(0).Token)
-            Assert.Null(lobjReadBack.MWTokensRowWise(1)(1))
-        Finally
-            If lobjTemplate IsNot Nothing Then lobjTemplate.Close()
-            If lobjConnection IsNot Nothing Then lobjConnection.Close()
-            For Each lstrFile As String In {lstrName, Constants.General.DATABASE_SCREENS}
-                File.Delete(Path.Combine(Application.StartupPath, lstrFile & ".db"))
-            Next
-            If Directory.Exists(lstrUserFolder) Then Directory.Delete(lstrUserFolder, True)
-        End Try
+                                      Dim lobjReadBack As New MarketWatchController(424243, pobjConnection, lobjWatch.Id)
+                                      Assert.Equal("SPREAD", lobjReadBack.MarketWatch.Name)
+                                      Assert.Equal(3, lobjReadBack.MarketWatchTokens.Count)
+                                      Assert.Equal(500, lobjReadBack.MWTokensRowWise(0)(0).Token)
+                                      Assert.Equal(600, lobjReadBack.MWTokensRowWise(0)(1).Token)
+                                      Assert.Equal(700, lobjReadBack.MWTokensRowWise(1)(0).Token)
+                                      Assert.Null(lobjReadBack.MWTokensRowWise(1)(1))
+                                  End Sub)
     End Sub
 
     ' Opens a fresh copy of the user's database with the shipped schema, runs the case, and

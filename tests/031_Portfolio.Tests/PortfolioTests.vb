@@ -25,8 +25,10 @@ Public Class PortfolioTests
             lobjForm.Show()
             Application.DoEvents()
             Dim lobjPortfolios As ComboBox = CType(Find(lobjForm, "cboPortfolios"), ComboBox)
-            lobjPortfolios.Items.Add(New ArbitragePortfolio(7, "Nifty pair", 1))
+            lobjPortfolios.Items.Add(New ArbitragePortfolio(7, "Nifty pair", 3))
             lobjPortfolios.SelectedIndex = 0
+            ' It selects the contract it was saved with ("Next", saved as 3).
+            Assert.Equal(2, CType(Find(lobjForm, "cboPContract"), ComboBox).SelectedIndex)
             CType(Find(lobjForm, "cboPContract"), ComboBox).SelectedIndex = 1
             Find(lobjForm, "txtSymbolIndex").Text = "INFY"
             Find(lobjForm, "txtSeries").Text = "EQ"
@@ -37,23 +39,6 @@ Public Class PortfolioTests
         lobjTimer.Dispose()
         Assert.Single(lobjMessages)
         Assert.Contains("The weightage can't be more than 100.", lobjMessages(0))
-    End Sub
-
-    ' Choosing a portfolio selects the contract it was saved with ("Next", saved as 3).
-    <Fact>
-    Public Sub PortfolioSelectsItsSavedContract()
-        Dim lobjTimer As New Timer With {.Interval = 50}
-        AddHandler lobjTimer.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(f) f.Visible AndAlso f.Modal).ToList().ForEach(Sub(f) f.Close())
-        lobjTimer.Start()
-        Using lobjForm As New frmPortfolio(Nothing)
-            lobjForm.Show()
-            Application.DoEvents()
-            Dim lobjPortfolios As ComboBox = CType(Find(lobjForm, "cboPortfolios"), ComboBox)
-            lobjPortfolios.Items.Add(New ArbitragePortfolio(7, "Nifty pair", 3))
-            lobjPortfolios.SelectedIndex = 0
-            Assert.Equal(2, CType(Find(lobjForm, "cboPContract"), ComboBox).SelectedIndex)
-        End Using
-        lobjTimer.Dispose()
     End Sub
 
     Private Shared Function Find(ByVal pobjForm As Form, ByVal pstrName As String) As Control

@@ -45,10 +45,8 @@ Public Class DownloadsTests
         End Using
     End Function
 
-    ' The masters archive is fetched over HTTP from location + "/" + name and unpacked into the
-    ' program's folder; a location that does not answer reports a failed download.
-    <Fact>
-    Public Sub HTTPDownloadFetchesTheArchiveAndUnpacksItIntoTheProgramFolder()
+    ' A folder of its own with a copy of the program's libraries and the launcher compiled there.
+    Private Shared Function MakeApp(ByVal pstrLauncher As String) As String
         Dim lstrApp As String = Path.Combine(Path.GetTempPath(), "downloads_" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(lstrApp)
         Dim lstrBin As String = Path.GetDirectoryName(GetType(Downloads.clsFTP).Assembly.Location)
@@ -57,8 +55,16 @@ Public Class DownloadsTests
         Next
         Dim lobjOptions As New CompilerParameters(New String() {"System.dll", Path.Combine(lstrApp, "Downloads.dll")}, Path.Combine(lstrApp, "Launcher.exe"))
         lobjOptions.GenerateExecutable = True
-        Assert.Empty(New Microsoft.CSharp.CSharpCodeProvider().CompileAssemblyFromSource(lobjOptions, LAUNCHER).Errors)
+        Assert.Empty(New Microsoft.CSharp.CSharpCodeProvider().CompileAssemblyFromSource(lobjOptions, pstrLauncher).Errors)
         File.WriteAllText(Path.Combine(lstrApp, "Launcher.exe.config"), "<configuration><appSettings><add key=""StartTrace"" value=""False"" /></appSettings></configuration>")
+        Return lstrApp
+    End Function
+
+    ' The masters archive is fetched over HTTP from location + "/" + name and unpacked into the
+    ' program's folder; a location that does not answer reports a failed download.
+    <Fact>
+    Public Sub HTTPDownloadFetchesTheArchiveAndUnpacksItIntoTheProgramFolder()
+        Dim lstrApp As String = MakeApp(LAUNCHER)
 
         Dim lobjArchive As New MemoryStream()
         Using lobjZip As New ZipOutputStream(lobjArchive)
@@ -97,17 +103,9 @@ Public Class DownloadsTests
     ' does not overflow.
     <Fact>
     Public Sub FtpDownloadOfAnArchiveOverTwentyOneMegabytesUnpacksIt()
-        Dim lstrApp As String = Path.Combine(Path.GetTempPath(), "downloads_" & Guid.NewGuid().ToString("N"))
+        Dim lstrApp As String = MakeApp(FTP_LAUNCHER)
         Dim lstrServed As String = Path.Combine(lstrApp, "served")
         Directory.CreateDirectory(lstrServed)
-        Dim lstrBin As String = Path.GetDirectoryName(GetType(Downloads.clsFTP).Assembly.Location)
-        For Each lstrFile As String In Directory.GetFiles(lstrBin, "*.dll")
-            File.Copy(lstrFile, Path.Combine(lstrApp, Path.GetFileName(lstrFile)))
-        Next
-        Dim lobjOptions As New CompilerParameters(New String() {"System.dll", Path.Combine(lstrApp, "Downloads.dll")}, Path.Combine(lstrApp, "Launcher.exe"))
-        lobjOptions.GenerateExecutable = True
-        Assert.Empty(New Microsoft.CSharp.CSharpCodeProvider().CompileAssemblyFromSource(lobjOptions, FTP_LAUNCHER).Errors)
-        File.WriteAllText(Path.Combine(lstrApp, "Launcher.exe.config"), "<configuration><appSettings><add key=""StartTrace"" value=""False"" /></appSettings></configuration>")
 
         Dim lintSize As Integer = 22 * 1024 * 1024
         Using lobjZip As New ZipOutputStream(File.Create(Path.Combine(lstrServed, "Large.zip")))
@@ -117,7 +115,7 @@ Public Class DownloadsTests
         End Using
 
         Dim lintPort As Integer = FreePort()
-        Dim lobjServer As Process = Process.Start(New ProcessStartInfo("/usr/bin/python3", """" & Path.Combine(lstrBin, "MastersFtp.py") & """ " & lintPort & " masters:masters """ & lstrServed & """") With {.UseShellExecute = False})
+        Dim lobjServer As Process = Process.Start(New ProcessStartInfo("/usr/bin/python3", """" & Path.Combine(Path.GetDirectoryName(GetType(Downloads.clsFTP).Assembly.Location), "MastersFtp.py") & """ " & lintPort & " masters:masters """ & lstrServed & """") With {.UseShellExecute = False})
         Try
             For lintTry As Integer = 1 To 100
                 Try

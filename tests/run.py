@@ -4,8 +4,9 @@ xunit console runner's JSON reporter and counts the results from its event lines
 while it unloads a test AppDomain that started timer threads, after all tests have reported: once
 every test collection has finished and the runner stays quiet, it is stopped. A test that starts and
 never reports (a crash) counts as failed. Mono's native graphics library can abort the runner now
-and then (a native crash report, or a report of a corrupted heap, in its output, no exit): the
-runner is then stopped and the assembly run again (three runs at most). Each run starts with the
+and then (a native crash report, Mono's report of a hung process, or a report of a corrupted heap,
+in its output, no exit): the runner is then stopped and the assembly run again (three runs at most).
+Each run starts with the
 runner's folder (the tests' start-up folder, where the programs write their files) as the package
 left it, and with a folder of its own as its home and temporary folder (HOME, TMPDIR): the file
 dialogs that tests answer open there, as Mono's file dialog keeps its last folder in the home, and
@@ -39,7 +40,7 @@ for dll in sorted(glob.glob('tests/*.Tests/bin/Debug/net48/*.Tests.dll')):
             text = open(out.name, errors='replace').read()
             done = text.count('"testCollectionStarting"') and \
                 text.count('"testCollectionStarting"') == text.count('"testCollectionFinished"')
-            crashed = any(m in text for m in ('Native Crash Reporting', 'double free or corruption', 'corrupted double-linked list'))
+            crashed = any(m in text for m in ('Native Crash Reporting', 'Mono process hang detected', 'double free or corruption', 'corrupted double-linked list'))
             if ((done or crashed) and now - last > 15) or now - start > 900:
                 p.kill()
         p.wait()

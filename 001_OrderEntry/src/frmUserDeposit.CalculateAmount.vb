@@ -164,7 +164,7 @@ Partial Public Class frmUserDeposit
         End If
 
         If Decimal.TryParse(CType(BuyPriceTextbox(intNumber), TextBox).Text.Trim, numVar) And Decimal.TryParse(CType(QuantityTextbox(intNumber), TextBox).Text.Trim, numVar) Then
-            If CType(CheckBuyBackSchemesCheckBox(intNumber), GUI.cmpCheckbox).Checked And _
+            If CheckBuyBackSchemesCheckBox(intNumber).Checked And _
                 CType(ConditionAmountText(intNumber), TextBox).Text.Trim <> String.Empty Then
                 If CType(QuantityTextbox(intNumber), TextBox).Text <> String.Empty Then
                     CType(BuyBackAmountTextbox(intNumber), TextBox).Text = String.Empty
@@ -187,7 +187,7 @@ Partial Public Class frmUserDeposit
         ' Total = (price + condition amount) * lots when the scheme is checked, else lots * price,
         ' e.g. (10 + 0.5) * 3 = 31.5.
         If Decimal.TryParse(CType(BuyPriceTextbox(intNumber), TextBox).Text.Trim, numVar) And Decimal.TryParse(CType(LotsTextbox(intNumber), TextBox).Text.Trim, numVar) Then
-            If CType(SchemesCheckBox(intNumber), GUI.cmpCheckbox).Checked And _
+            If SchemesCheckBox(intNumber).Checked And _
                 CType(ConditionAmountText(intNumber), TextBox).Text.Trim <> String.Empty Then
                 If CType(LotsTextbox(intNumber), TextBox).Text <> String.Empty Then
                     CType(TotalTextbox(intNumber), TextBox).Text = String.Empty
@@ -207,7 +207,7 @@ Partial Public Class frmUserDeposit
         ' They must run after the base values are rebuilt above, e.g. total 31.5 + 0.25 * 3 lots =
         ' 32.25.
         If Decimal.TryParse(CType(BuyPriceTextbox(intNumber), TextBox).Text.Trim, numVar) And Decimal.TryParse(CType(ConditionAmountSellText(intNumber), TextBox).Text.Trim, numVar) Then
-            If CType(CheckBuyOnSchemesCheckBox(intNumber), GUI.cmpCheckbox).Checked And _
+            If CheckBuyOnSchemesCheckBox(intNumber).Checked And _
                 CType(ConditionAmountSellText(intNumber), TextBox).Text.Trim <> String.Empty Then
                 If CType(ConditionAmountSellText(intNumber), TextBox).Text <> String.Empty AndAlso CType(TotalTextbox(intNumber), TextBox).Text <> String.Empty Then
                     Quantity = CDbl(CType(ConditionAmountSellText(intNumber), TextBox).Text.Trim)
@@ -221,7 +221,7 @@ Partial Public Class frmUserDeposit
         ' Applied after the buy-on addition, so with both schemes checked the two per-lot amounts
         ' accumulate on the total.
         If Decimal.TryParse(CType(BuyPriceTextbox(intNumber), TextBox).Text.Trim, numVar) And Decimal.TryParse(CType(ConditionAmountShortSellText(intNumber), TextBox).Text.Trim, numVar) Then
-            If CType(CheckSellOnSchemesCheckBox(intNumber), GUI.cmpCheckbox).Checked And _
+            If CheckSellOnSchemesCheckBox(intNumber).Checked And _
                 CType(ConditionAmountShortSellText(intNumber), TextBox).Text.Trim <> String.Empty Then
                 If CType(ConditionAmountShortSellText(intNumber), TextBox).Text <> String.Empty AndAlso CType(TotalTextbox(intNumber), TextBox).Text <> String.Empty Then
                     Quantity = CDbl(CType(ConditionAmountShortSellText(intNumber), TextBox).Text.Trim)
@@ -235,7 +235,7 @@ Partial Public Class frmUserDeposit
         ' The sell amount is used again here per unit of quantity, e.g. buy-back 1050 + 0.25 * 100
         ' = 1075. One entry can therefore raise both the total and the buy-back amount.
         If Decimal.TryParse(CType(BuyPriceTextbox(intNumber), TextBox).Text.Trim, numVar) And Decimal.TryParse(CType(ConditionAmountSellText(intNumber), TextBox).Text.Trim, numVar) Then
-            If CType(CheckSellBackSchemesCheckBox(intNumber), GUI.cmpCheckbox).Checked And _
+            If CheckSellBackSchemesCheckBox(intNumber).Checked And _
                 CType(ConditionAmountSellText(intNumber), TextBox).Text.Trim <> String.Empty Then
                 If CType(ConditionAmountSellText(intNumber), TextBox).Text <> String.Empty AndAlso CType(BuyBackAmountTextbox(intNumber), TextBox).Text <> String.Empty Then
                     BuyPriceSpread = CDbl(CType(ConditionAmountSellText(intNumber), TextBox).Text)
@@ -248,7 +248,7 @@ Partial Public Class frmUserDeposit
 
         ' Adds the short-sell amount per unit of quantity after any sell-back addition.
         If Decimal.TryParse(CType(BuyPriceTextbox(intNumber), TextBox).Text.Trim, numVar) And Decimal.TryParse(CType(ConditionAmountShortSellText(intNumber), TextBox).Text.Trim, numVar) Then
-            If CType(CheckSellShortSchemesCheckBox(intNumber), GUI.cmpCheckbox).Checked And _
+            If CheckSellShortSchemesCheckBox(intNumber).Checked And _
                 CType(ConditionAmountShortSellText(intNumber), TextBox).Text.Trim <> String.Empty Then
                 If CType(ConditionAmountShortSellText(intNumber), TextBox).Text <> String.Empty AndAlso CType(BuyBackAmountTextbox(intNumber), TextBox).Text <> String.Empty Then
                     BuyPriceSpread = CDbl(CType(ConditionAmountShortSellText(intNumber), TextBox).Text)

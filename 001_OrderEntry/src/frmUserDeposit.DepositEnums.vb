@@ -100,65 +100,65 @@ Partial Public Class frmUserDeposit
         If chkStockSelfSynSch(currentIndex).Checked Or chkEligible(currentIndex).Checked Then
             txtStockSynSch(currentIndex).Enabled = True
         Else
-            CType(txtStockSynSch(currentIndex), GUI.cmpTextbox).Text = Constants.General.EMPTY_STRING
+            txtStockSynSch(currentIndex).Text = Constants.General.EMPTY_STRING
             txtStockSynSch(currentIndex).Enabled = False
         End If
 
         ' No recalculation when any of these five fields holds exactly Constants.General.ONE.
-        If (CType(txtMarketValue(currentIndex), GUI.cmpTextbox).Text.Trim = Constants.General.ONE) Or _
-            (CType(mrgStockNetValue(currentIndex), GUI.cmpTextbox).Text.Trim = Constants.General.ONE) Or _
-            (CType(txtStockSynSch(currentIndex), GUI.cmpTextbox).Text.Trim = Constants.General.ONE) Or _
-            (CType(txtStockCurrentRate(currentIndex), GUI.cmpTextbox).Text.Trim = Constants.General.ONE) Or _
-            (CType(txtStockInStockNetValue(currentIndex), GUI.cmpTextbox).Text.Trim = Constants.General.ONE) Then Exit Sub
+        If (txtMarketValue(currentIndex).Text.Trim = Constants.General.ONE) Or _
+            (mrgStockNetValue(currentIndex).Text.Trim = Constants.General.ONE) Or _
+            (txtStockSynSch(currentIndex).Text.Trim = Constants.General.ONE) Or _
+            (txtStockCurrentRate(currentIndex).Text.Trim = Constants.General.ONE) Or _
+            (txtStockInStockNetValue(currentIndex).Text.Trim = Constants.General.ONE) Then Exit Sub
 
 
         ' All five fields are required. From here on, none of them is empty.
-        If (CType(txtMarketValue(currentIndex), GUI.cmpTextbox).Text.Trim = Constants.General.EMPTY_STRING) Or _
-            (CType(mrgStockNetValue(currentIndex), GUI.cmpTextbox).Text.Trim = Constants.General.EMPTY_STRING) Or _
-            (CType(txtStockSynSch(currentIndex), GUI.cmpTextbox).Text.Trim = Constants.General.EMPTY_STRING) Or _
-            (CType(txtStockCurrentRate(currentIndex), GUI.cmpTextbox).Text.Trim = Constants.General.EMPTY_STRING) Or _
-            (CType(txtStockInStockNetValue(currentIndex), GUI.cmpTextbox).Text.Trim = Constants.General.EMPTY_STRING) Then Exit Sub
+        If (txtMarketValue(currentIndex).Text.Trim = Constants.General.EMPTY_STRING) Or _
+            (mrgStockNetValue(currentIndex).Text.Trim = Constants.General.EMPTY_STRING) Or _
+            (txtStockSynSch(currentIndex).Text.Trim = Constants.General.EMPTY_STRING) Or _
+            (txtStockCurrentRate(currentIndex).Text.Trim = Constants.General.EMPTY_STRING) Or _
+            (txtStockInStockNetValue(currentIndex).Text.Trim = Constants.General.EMPTY_STRING) Then Exit Sub
 
 
         ' The row's rate is taken from the market value field, not from txtStockCurrentRate. It
         ' stays 0 if the market value does not parse.
-        If Decimal.TryParse(CType(txtMarketValue(currentIndex), GUI.cmpTextbox).Text.Trim, cellDecision) Then
-            If CType(txtMarketValue(currentIndex), GUI.cmpTextbox).Text.Trim = Constants.General.EMPTY_STRING Then
+        If Decimal.TryParse(txtMarketValue(currentIndex).Text.Trim, cellDecision) Then
+            If txtMarketValue(currentIndex).Text.Trim = Constants.General.EMPTY_STRING Then
                 stockRate = 0
             Else
-                stockRate = CType(txtMarketValue(currentIndex), GUI.cmpTextbox).Text.Trim
+                stockRate = txtMarketValue(currentIndex).Text.Trim
             End If
 
-            If CType(txtMarketValue(currentIndex), GUI.cmpTextbox).Text.Trim = Constants.General.EMPTY_STRING Then
-                CType(chkIsEligible(currentIndex), GUI.cmpCheckbox).Checked = False
+            If txtMarketValue(currentIndex).Text.Trim = Constants.General.EMPTY_STRING Then
+                chkIsEligible(currentIndex).Checked = False
             Else
-                CType(chkIsEligible(currentIndex), GUI.cmpCheckbox).Checked = True
+                chkIsEligible(currentIndex).Checked = True
             End If
         End If
 
         ' In-stock net value is (rate + txtStockSynSch) * margin when chkEligible is ticked, else
         ' margin * rate. For example, 100, 10 and 0.5 give 55. A margin of 0 or 100 leaves it as
         ' it is.
-        If Decimal.TryParse(CType(txtMarketValue(currentIndex), GUI.cmpTextbox).Text.Trim, cellDecision) And _
-               Decimal.TryParse(CType(mrgStockNetValue(currentIndex), GUI.cmpTextbox).Text.Trim, cellDecision) Then
+        If Decimal.TryParse(txtMarketValue(currentIndex).Text.Trim, cellDecision) And _
+               Decimal.TryParse(mrgStockNetValue(currentIndex).Text.Trim, cellDecision) Then
 
-            If (CType(chkEligible(currentIndex), GUI.cmpCheckbox).Checked = True) And (CType(txtStockSynSch(currentIndex), cmpTextbox).Text.Trim <> Constants.General.EMPTY_STRING) Then
+            If (chkEligible(currentIndex).Checked = True) And (txtStockSynSch(currentIndex).Text.Trim <> Constants.General.EMPTY_STRING) Then
 
-                If (CType(mrgStockNetValue(currentIndex), GUI.cmpTextbox).Text <> Constants.General.EMPTY_STRING) AndAlso _
-               (CType(mrgStockNetValue(currentIndex), GUI.cmpTextbox).Text <> Constants.General.ZERO) AndAlso _
-               (CType(mrgStockNetValue(currentIndex), GUI.cmpTextbox).Text <> Constants.General.ONE_ZERO_ZERO) Then
-                    CType(txtStockInStockNetValue(currentIndex), GUI.cmpTextbox).Text = Constants.General.EMPTY_STRING
-                    mcsNetValue = (stockRate + CType(txtStockSynSch(currentIndex), cmpTextbox).Text) * CType(mrgStockNetValue(currentIndex), GUI.cmpTextbox).Text
-                    CType(txtStockInStockNetValue(currentIndex), GUI.cmpTextbox).Text = Math.Round(mcsNetValue, 2)
+                If (mrgStockNetValue(currentIndex).Text <> Constants.General.EMPTY_STRING) AndAlso _
+               (mrgStockNetValue(currentIndex).Text <> Constants.General.ZERO) AndAlso _
+               (mrgStockNetValue(currentIndex).Text <> Constants.General.ONE_ZERO_ZERO) Then
+                    txtStockInStockNetValue(currentIndex).Text = Constants.General.EMPTY_STRING
+                    mcsNetValue = (stockRate + txtStockSynSch(currentIndex).Text) * mrgStockNetValue(currentIndex).Text
+                    txtStockInStockNetValue(currentIndex).Text = Math.Round(mcsNetValue, 2)
                 End If
 
             Else
-                If (CType(mrgStockNetValue(currentIndex), GUI.cmpTextbox).Text <> Constants.General.EMPTY_STRING) AndAlso _
-                            (CType(mrgStockNetValue(currentIndex), GUI.cmpTextbox).Text <> Constants.General.ZERO) AndAlso _
-                            (CType(mrgStockNetValue(currentIndex), GUI.cmpTextbox).Text <> Constants.General.ONE_ZERO_ZERO) Then
-                    CType(txtStockInStockNetValue(currentIndex), GUI.cmpTextbox).Text = Constants.General.EMPTY_STRING
-                    mcsNetValue = CType(mrgStockNetValue(currentIndex), GUI.cmpTextbox).Text * stockRate
-                    CType(txtStockInStockNetValue(currentIndex), GUI.cmpTextbox).Text = Math.Round(mcsNetValue, 2)
+                If (mrgStockNetValue(currentIndex).Text <> Constants.General.EMPTY_STRING) AndAlso _
+                            (mrgStockNetValue(currentIndex).Text <> Constants.General.ZERO) AndAlso _
+                            (mrgStockNetValue(currentIndex).Text <> Constants.General.ONE_ZERO_ZERO) Then
+                    txtStockInStockNetValue(currentIndex).Text = Constants.General.EMPTY_STRING
+                    mcsNetValue = mrgStockNetValue(currentIndex).Text * stockRate
+                    txtStockInStockNetValue(currentIndex).Text = Math.Round(mcsNetValue, 2)
                 End If
             End If
         End If
@@ -167,22 +167,22 @@ Partial Public Class frmUserDeposit
         ' fake-trade additions below therefore start from a fresh base instead of adding again to
         ' last event's total. For example, 100 + 10 at 0.8 gives 88, and without self syn sch 100
         ' * 0.8 gives 80.
-        If Decimal.TryParse(CType(txtMarketValue(currentIndex), GUI.cmpTextbox).Text.Trim, cellDecision) And _
-                    Decimal.TryParse(CType(txtStockCurrentRate(currentIndex), GUI.cmpTextbox).Text.Trim, cellDecision) Then
+        If Decimal.TryParse(txtMarketValue(currentIndex).Text.Trim, cellDecision) And _
+                    Decimal.TryParse(txtStockCurrentRate(currentIndex).Text.Trim, cellDecision) Then
 
-            If (CType(chkStockSelfSynSch(currentIndex), GUI.cmpCheckbox).Checked = True) And _
-               (CType(txtStockSynSch(currentIndex), GUI.cmpTextbox).Text.Trim <> Constants.General.EMPTY_STRING) Then
+            If (chkStockSelfSynSch(currentIndex).Checked = True) And _
+               (txtStockSynSch(currentIndex).Text.Trim <> Constants.General.EMPTY_STRING) Then
 
-                If (CType(txtStockCurrentRate(currentIndex), GUI.cmpTextbox).Text <> Constants.General.EMPTY_STRING) And (CType(txtStockSynSch(currentIndex), cmpTextbox).Text.Trim <> Constants.General.EMPTY_STRING) Then
-                    CType(txtCash(currentIndex), GUI.cmpTextbox).Text = Constants.General.EMPTY_STRING
-                    netValue = (stockRate + CType(txtStockSynSch(currentIndex), cmpTextbox).Text.Trim) * CType(txtStockCurrentRate(currentIndex), GUI.cmpTextbox).Text
-                    CType(txtCash(currentIndex), GUI.cmpTextbox).Text = Math.Round(netValue, 2)
+                If (txtStockCurrentRate(currentIndex).Text <> Constants.General.EMPTY_STRING) And (txtStockSynSch(currentIndex).Text.Trim <> Constants.General.EMPTY_STRING) Then
+                    txtCash(currentIndex).Text = Constants.General.EMPTY_STRING
+                    netValue = (stockRate + txtStockSynSch(currentIndex).Text.Trim) * txtStockCurrentRate(currentIndex).Text
+                    txtCash(currentIndex).Text = Math.Round(netValue, 2)
                 End If
             Else
-                If CType(txtStockCurrentRate(currentIndex), GUI.cmpTextbox).Text.Trim <> Constants.General.EMPTY_STRING Then
-                    CType(txtCash(currentIndex), GUI.cmpTextbox).Text = Constants.General.EMPTY_STRING
-                    netValue = CType(txtStockCurrentRate(currentIndex), GUI.cmpTextbox).Text * stockRate
-                    CType(txtCash(currentIndex), GUI.cmpTextbox).Text = Math.Round(netValue, 2)
+                If txtStockCurrentRate(currentIndex).Text.Trim <> Constants.General.EMPTY_STRING Then
+                    txtCash(currentIndex).Text = Constants.General.EMPTY_STRING
+                    netValue = txtStockCurrentRate(currentIndex).Text * stockRate
+                    txtCash(currentIndex).Text = Math.Round(netValue, 2)
                 End If
             End If
 
@@ -191,16 +191,16 @@ Partial Public Class frmUserDeposit
 
         ' Adds the pledged amount, rounded to 2 places, times the current rate to cash. For
         ' example, 88 + 20 * 0.8 gives 104.
-        If Decimal.TryParse(CType(txtMarketValue(currentIndex), GUI.cmpTextbox).Text.Trim, cellDecision) And _
-                  Decimal.TryParse(CType(txtStockPLeging(currentIndex), GUI.cmpTextbox).Text.Trim, cellDecision) And _
-                  Decimal.TryParse(CType(txtStockCurrentRate(currentIndex), GUI.cmpTextbox).Text.Trim, cellDecision) Then
+        If Decimal.TryParse(txtMarketValue(currentIndex).Text.Trim, cellDecision) And _
+                  Decimal.TryParse(txtStockPLeging(currentIndex).Text.Trim, cellDecision) And _
+                  Decimal.TryParse(txtStockCurrentRate(currentIndex).Text.Trim, cellDecision) Then
 
-            If (CType(chkStockPLeging(currentIndex), GUI.cmpCheckbox).Checked = True) And (CType(txtStockPLeging(currentIndex), GUI.cmpTextbox).Text.Trim <> Constants.General.EMPTY_STRING) Then
+            If (chkStockPLeging(currentIndex).Checked = True) And (txtStockPLeging(currentIndex).Text.Trim <> Constants.General.EMPTY_STRING) Then
 
-                If (CType(txtStockPLeging(currentIndex), GUI.cmpTextbox).Text <> Constants.General.EMPTY_STRING) AndAlso _
-                    (CType(txtCash(currentIndex), GUI.cmpTextbox).Text <> Constants.General.EMPTY_STRING) Then
-                    netValue = CType(txtStockPLeging(currentIndex), GUI.cmpTextbox).Text.Trim
-                    CType(txtCash(currentIndex), GUI.cmpTextbox).Text = Math.Round(((CType(txtCash(currentIndex), GUI.cmpTextbox).Text.Trim) + (Math.Round(netValue, 2) * CType(txtStockCurrentRate(currentIndex), GUI.cmpTextbox).Text)), 2)
+                If (txtStockPLeging(currentIndex).Text <> Constants.General.EMPTY_STRING) AndAlso _
+                    (txtCash(currentIndex).Text <> Constants.General.EMPTY_STRING) Then
+                    netValue = txtStockPLeging(currentIndex).Text.Trim
+                    txtCash(currentIndex).Text = Math.Round(((txtCash(currentIndex).Text.Trim) + (Math.Round(netValue, 2) * txtStockCurrentRate(currentIndex).Text)), 2)
                 End If
 
             End If
@@ -208,16 +208,16 @@ Partial Public Class frmUserDeposit
 
         ' Adds the fake-trade amount times the current rate to cash, the same way as the pledge
         ' above.
-        If Decimal.TryParse(CType(txtMarketValue(currentIndex), GUI.cmpTextbox).Text.Trim, cellDecision) And _
-           Decimal.TryParse(CType(txtStockFakeTrade(currentIndex), GUI.cmpTextbox).Text.Trim, cellDecision) And _
-           Decimal.TryParse(CType(txtStockCurrentRate(currentIndex), GUI.cmpTextbox).Text.Trim, cellDecision) Then
+        If Decimal.TryParse(txtMarketValue(currentIndex).Text.Trim, cellDecision) And _
+           Decimal.TryParse(txtStockFakeTrade(currentIndex).Text.Trim, cellDecision) And _
+           Decimal.TryParse(txtStockCurrentRate(currentIndex).Text.Trim, cellDecision) Then
 
-            If (CType(chkEligibleShortSilentFT(currentIndex), GUI.cmpCheckbox).Checked = True) And (CType(txtStockFakeTrade(currentIndex), GUI.cmpTextbox).Text.Trim <> Constants.General.EMPTY_STRING) Then
+            If (chkEligibleShortSilentFT(currentIndex).Checked = True) And (txtStockFakeTrade(currentIndex).Text.Trim <> Constants.General.EMPTY_STRING) Then
 
-                If (CType(txtStockFakeTrade(currentIndex), GUI.cmpTextbox).Text <> Constants.General.EMPTY_STRING) AndAlso _
-                    (CType(txtCash(currentIndex), GUI.cmpTextbox).Text <> Constants.General.EMPTY_STRING) Then
-                    netValue = CType(txtStockFakeTrade(currentIndex), GUI.cmpTextbox).Text.Trim
-                    CType(txtCash(currentIndex), GUI.cmpTextbox).Text = Math.Round(((CType(txtCash(currentIndex), GUI.cmpTextbox).Text.Trim) + (Math.Round(netValue, 2) * CType(txtStockCurrentRate(currentIndex), GUI.cmpTextbox).Text)), 2)
+                If (txtStockFakeTrade(currentIndex).Text <> Constants.General.EMPTY_STRING) AndAlso _
+                    (txtCash(currentIndex).Text <> Constants.General.EMPTY_STRING) Then
+                    netValue = txtStockFakeTrade(currentIndex).Text.Trim
+                    txtCash(currentIndex).Text = Math.Round(((txtCash(currentIndex).Text.Trim) + (Math.Round(netValue, 2) * txtStockCurrentRate(currentIndex).Text)), 2)
                 End If
             End If
         End If
@@ -225,17 +225,17 @@ Partial Public Class frmUserDeposit
         ' txtStockPLeging is also used here, so with both boxes ticked the pledged amount raises
         ' cash above and in-stock net value here. This block depends on the in-stock value already
         ' being rebuilt earlier.
-        If Decimal.TryParse(CType(txtMarketValue(currentIndex), GUI.cmpTextbox).Text.Trim, cellDecision) And _
-           Decimal.TryParse(CType(txtStockPLeging(currentIndex), GUI.cmpTextbox).Text.Trim, cellDecision) And _
-           Decimal.TryParse(CType(mrgStockNetValue(currentIndex), GUI.cmpTextbox).Text.Trim, cellDecision) Then
+        If Decimal.TryParse(txtMarketValue(currentIndex).Text.Trim, cellDecision) And _
+           Decimal.TryParse(txtStockPLeging(currentIndex).Text.Trim, cellDecision) And _
+           Decimal.TryParse(mrgStockNetValue(currentIndex).Text.Trim, cellDecision) Then
 
-            If (CType(chkEligibleLongSilentFT(currentIndex), GUI.cmpCheckbox).Checked = True) And (CType(txtStockPLeging(currentIndex), GUI.cmpTextbox).Text.Trim <> Constants.General.EMPTY_STRING) Then
+            If (chkEligibleLongSilentFT(currentIndex).Checked = True) And (txtStockPLeging(currentIndex).Text.Trim <> Constants.General.EMPTY_STRING) Then
 
-                If (CType(txtStockPLeging(currentIndex), GUI.cmpTextbox).Text <> Constants.General.EMPTY_STRING) AndAlso _
-                    (CType(txtStockInStockNetValue(currentIndex), GUI.cmpTextbox).Text <> Constants.General.EMPTY_STRING) Then
-                    netValue = CType(txtStockPLeging(currentIndex), GUI.cmpTextbox).Text
-                    If (CType(mrgStockNetValue(currentIndex), GUI.cmpTextbox).Text <> Constants.General.EMPTY_STRING) Then
-                        CType(txtStockInStockNetValue(currentIndex), GUI.cmpTextbox).Text = Math.Round(((CType(txtStockInStockNetValue(currentIndex), GUI.cmpTextbox).Text.Trim) + (Math.Round(netValue, 2) * CType(mrgStockNetValue(currentIndex), GUI.cmpTextbox).Text)), 2)
+                If (txtStockPLeging(currentIndex).Text <> Constants.General.EMPTY_STRING) AndAlso _
+                    (txtStockInStockNetValue(currentIndex).Text <> Constants.General.EMPTY_STRING) Then
+                    netValue = txtStockPLeging(currentIndex).Text
+                    If (mrgStockNetValue(currentIndex).Text <> Constants.General.EMPTY_STRING) Then
+                        txtStockInStockNetValue(currentIndex).Text = Math.Round(((txtStockInStockNetValue(currentIndex).Text.Trim) + (Math.Round(netValue, 2) * mrgStockNetValue(currentIndex).Text)), 2)
                     End If
                 End If
             End If
@@ -243,17 +243,17 @@ Partial Public Class frmUserDeposit
 
         ' Adds fake-trade amount times margin to in-stock net value. For example, 55 + 10 * 0.5
         ' gives 60.
-        If Decimal.TryParse(CType(txtMarketValue(currentIndex), GUI.cmpTextbox).Text.Trim, cellDecision) And _
-           Decimal.TryParse(CType(txtStockFakeTrade(currentIndex), GUI.cmpTextbox).Text.Trim, cellDecision) And _
-           Decimal.TryParse(CType(mrgStockNetValue(currentIndex), GUI.cmpTextbox).Text.Trim, cellDecision) Then
+        If Decimal.TryParse(txtMarketValue(currentIndex).Text.Trim, cellDecision) And _
+           Decimal.TryParse(txtStockFakeTrade(currentIndex).Text.Trim, cellDecision) And _
+           Decimal.TryParse(mrgStockNetValue(currentIndex).Text.Trim, cellDecision) Then
 
-            If (CType(chkEligibleSellSilentPledge(currentIndex), GUI.cmpCheckbox).Checked = True) And (CType(txtStockFakeTrade(currentIndex), GUI.cmpTextbox).Text.Trim <> Constants.General.EMPTY_STRING) Then
+            If (chkEligibleSellSilentPledge(currentIndex).Checked = True) And (txtStockFakeTrade(currentIndex).Text.Trim <> Constants.General.EMPTY_STRING) Then
 
-                If (CType(txtStockFakeTrade(currentIndex), GUI.cmpTextbox).Text <> Constants.General.EMPTY_STRING) AndAlso _
-                    (CType(txtStockInStockNetValue(currentIndex), GUI.cmpTextbox).Text <> Constants.General.EMPTY_STRING) Then
-                    netValue = CType(txtStockFakeTrade(currentIndex), GUI.cmpTextbox).Text
-                    If (CType(mrgStockNetValue(currentIndex), GUI.cmpTextbox).Text <> Constants.General.EMPTY_STRING) Then
-                        CType(txtStockInStockNetValue(currentIndex), GUI.cmpTextbox).Text = Math.Round(((CType(txtStockInStockNetValue(currentIndex), GUI.cmpTextbox).Text.Trim) + (Math.Round(netValue, 2) * CType(mrgStockNetValue(currentIndex), GUI.cmpTextbox).Text)), 2)
+                If (txtStockFakeTrade(currentIndex).Text <> Constants.General.EMPTY_STRING) AndAlso _
+                    (txtStockInStockNetValue(currentIndex).Text <> Constants.General.EMPTY_STRING) Then
+                    netValue = txtStockFakeTrade(currentIndex).Text
+                    If (mrgStockNetValue(currentIndex).Text <> Constants.General.EMPTY_STRING) Then
+                        txtStockInStockNetValue(currentIndex).Text = Math.Round(((txtStockInStockNetValue(currentIndex).Text.Trim) + (Math.Round(netValue, 2) * mrgStockNetValue(currentIndex).Text)), 2)
                     End If
                 End If
 

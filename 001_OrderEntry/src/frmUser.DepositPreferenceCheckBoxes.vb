@@ -12,16 +12,16 @@ Partial Public Class frmUser
 
 #Region " Windows Form Designer generated code "
 
-    Private 퀍큲() As String
+    Private astrDepositPreferences() As String
 
     Private Sub cmbDepositPref_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
         Try
             퀈퀼()
 
-            ' The trimmed combo text is matched by position against 퀍큲(0) to 퀍큲(3). If it matches
+            ' The trimmed combo text is matched by position against astrDepositPreferences(0) to astrDepositPreferences(3). If it matches
             ' none of them, the panels and values are left as they were, but permissions are still
-            ' refreshed below. A 퀍큲 shorter than four entries throws here, and the Catch logs it.
-            If cmbDepositPref.Text.Trim = 퀍큲(0) Then
+            ' refreshed below. An astrDepositPreferences shorter than four entries throws here, and the Catch logs it.
+            If cmbDepositPref.Text.Trim = astrDepositPreferences(0) Then
                 ' Each branch shows exactly one panel. It also zeroes all four preference numbers,
                 ' not just the one for the panel being shown. The text boxes and check boxes are
                 ' not touched here.
@@ -34,7 +34,7 @@ Partial Public Class frmUser
                 ValDepositPreference_MTF = 0
                 ValDepositPreference_PTST = 0
 
-            ElseIf cmbDepositPref.Text.Trim = 퀍큲(1) Then
+            ElseIf cmbDepositPref.Text.Trim = astrDepositPreferences(1) Then
                 tlpnlValueMargin.Visible = False
                 tlpnlValueMargin_Del.Visible = True
                 tlpnlValueMargin_MTF.Visible = False
@@ -44,7 +44,7 @@ Partial Public Class frmUser
                 ValDepositPreference_MTF = 0
                 ValDepositPreference_PTST = 0
 
-            ElseIf cmbDepositPref.Text.Trim = 퀍큲(2) Then
+            ElseIf cmbDepositPref.Text.Trim = astrDepositPreferences(2) Then
                 tlpnlValueMargin.Visible = False
                 tlpnlValueMargin_Del.Visible = False
                 tlpnlValueMargin_MTF.Visible = True
@@ -54,7 +54,7 @@ Partial Public Class frmUser
                 ValDepositPreference_MTF = 0
                 ValDepositPreference_PTST = 0
 
-            ElseIf cmbDepositPref.Text.Trim = 퀍큲(3) Then
+            ElseIf cmbDepositPref.Text.Trim = astrDepositPreferences(3) Then
                 tlpnlValueMargin.Visible = False
                 tlpnlValueMargin_Del.Visible = False
                 tlpnlValueMargin_MTF.Visible = False

@@ -22,7 +22,7 @@ Partial Public Class frmUserSettings
     ''' the array must hold at least 31 entries. Slot 1 is normalized first, and slot 0 is set only
     ''' while 큠큮 is True.
     ''' </summary>
-    Private 큠큁() As String
+    Private mstrOrderSettings() As String
 
 #Region "Event Handlers"
 
@@ -33,10 +33,10 @@ Partial Public Class frmUserSettings
     Private Sub 퀌(ByVal sender As Object, ByVal e As System.EventArgs)
         ' If slot 1 matches fn.퀈() or fn.퀈퀉(), it is replaced by 큕(...) before any field is
         ' stored. Every handler below repeats this step.
-        Dim strMode As String = 큠큁(1)
+        Dim strMode As String = mstrOrderSettings(1)
         If strMode.Equals(fn.퀈()) OrElse strMode.Equals(fn.퀈퀉()) Then
             strMode = 큕(fn.퀈(), fn.퀈(), fn.퀈())
-            큠큁(1) = strMode
+            mstrOrderSettings(1) = strMode
         End If
         Dim strResult As String
         Dim Id As String = fn.큓큸()
@@ -70,16 +70,16 @@ Partial Public Class frmUserSettings
         ' This is reached only after every check passes. On failure the box is cleared and slot 2
         ' keeps its previous value.
         If 큠큮 = True Then
-            큠큁(0) = fn.큈()
+            mstrOrderSettings(0) = fn.큈()
         End If
-        큠큁(2) = 큲.Text.Trim
+        mstrOrderSettings(2) = 큲.Text.Trim
     End Sub
 
     Private Sub 퀍(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim strMode As String = 큠큁(1)
+        Dim strMode As String = mstrOrderSettings(1)
         If strMode.Equals(fn.퀈()) OrElse strMode.Equals(fn.퀈퀉()) Then
             strMode = 큕(fn.퀈(), fn.퀈(), fn.퀈())
-            큠큁(1) = strMode
+            mstrOrderSettings(1) = strMode
         End If
         If IsNumeric(퀫큃.Text) Then
 
@@ -115,9 +115,9 @@ Partial Public Class frmUserSettings
             End If
         End If
         If 큠큮 = True Then
-            큠큁(0) = fn.큈()
+            mstrOrderSettings(0) = fn.큈()
         End If
-        큠큁(3) = 퀫큃.Text.Trim
+        mstrOrderSettings(3) = 퀫큃.Text.Trim
     End Sub
 
 #End Region
@@ -125,10 +125,10 @@ Partial Public Class frmUserSettings
 #Region "Price TextBox Event"
 
     Private Sub 퀦(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim strMode As String = 큠큁(1)
+        Dim strMode As String = mstrOrderSettings(1)
         If strMode.Equals(fn.퀈()) OrElse strMode.Equals(fn.퀈퀉()) Then
             strMode = 큕(fn.퀈(), fn.퀈(), fn.퀈())
-            큠큁(1) = strMode
+            mstrOrderSettings(1) = strMode
         End If
         Dim strResult As String
 
@@ -154,9 +154,9 @@ Partial Public Class frmUserSettings
         End If
 
         If 큠큮 = True Then
-            큠큁(0) = fn.큈()
+            mstrOrderSettings(0) = fn.큈()
         End If
-        큠큁(4) = 퀵.Text.Trim
+        mstrOrderSettings(4) = 퀵.Text.Trim
     End Sub
 
 #End Region
@@ -167,17 +167,17 @@ Partial Public Class frmUserSettings
     ''' Slot 5 takes the trimmed text as typed, with no validation.
     ''' </summary>
     Private Sub 큎(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim strMode As String = 큠큁(1)
+        Dim strMode As String = mstrOrderSettings(1)
         If strMode.Equals(fn.퀈()) OrElse strMode.Equals(fn.퀈퀉()) Then
             strMode = 큕(fn.퀈(), fn.퀈(), fn.퀈())
-            큠큁(1) = strMode
+            mstrOrderSettings(1) = strMode
         End If
 
 
         If 큠큮 = True Then
-            큠큁(0) = fn.큈()
+            mstrOrderSettings(0) = fn.큈()
         End If
-        큠큁(5) = 퀫큏.Text.Trim
+        mstrOrderSettings(5) = 퀫큏.Text.Trim
     End Sub
 
 #End Region
@@ -188,16 +188,16 @@ Partial Public Class frmUserSettings
     ''' Slot 6 takes the trimmed text as typed, with no validation.
     ''' </summary>
     Private Sub 퀓(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim strMode As String = 큠큁(1)
+        Dim strMode As String = mstrOrderSettings(1)
         If strMode.Equals(fn.퀈()) OrElse strMode.Equals(fn.퀈퀉()) Then
             strMode = 큕(fn.퀈(), fn.퀈(), fn.퀈())
-            큠큁(1) = strMode
+            mstrOrderSettings(1) = strMode
         End If
 
         If 큠큮 = True Then
-            큠큁(0) = fn.큈()
+            mstrOrderSettings(0) = fn.큈()
         End If
-        큠큁(6) = 퀫큩.Text.Trim
+        mstrOrderSettings(6) = 퀫큩.Text.Trim
     End Sub
 
 #End Region
@@ -205,36 +205,36 @@ Partial Public Class frmUserSettings
 
     Private Sub 퀆(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        Dim strMode As String = 큠큁(1)
+        Dim strMode As String = mstrOrderSettings(1)
         If strMode.Equals(fn.퀈()) OrElse strMode.Equals(fn.퀈퀉()) Then
             strMode = 큕(fn.퀈(), fn.퀈(), fn.퀈())
-            큠큁(1) = strMode
+            mstrOrderSettings(1) = strMode
         End If
 
         If 큠큮 = True Then
-            큠큁(0) = fn.큈()
+            mstrOrderSettings(0) = fn.큈()
         End If
 
         ' Checkbox slots store fn.큈() when checked and fn.퀒() when not.
         If 퀫클.Checked Then
-            큠큁(7) = fn.큈()
+            mstrOrderSettings(7) = fn.큈()
         Else
-            큠큁(7) = fn.퀒()
+            mstrOrderSettings(7) = fn.퀒()
         End If
     End Sub
 
     Private Sub 큠(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        ' This guard skips everything until 큠큁 is assigned.
-        If 큠큁 IsNot Nothing Then
-            Dim strMode As String = 큠큁(1)
+        ' This guard skips everything until mstrOrderSettings is assigned.
+        If mstrOrderSettings IsNot Nothing Then
+            Dim strMode As String = mstrOrderSettings(1)
             If strMode.Equals(fn.퀈()) OrElse strMode.Equals(fn.퀈퀉()) Then
                 strMode = 큕(fn.퀈(), fn.퀈(), fn.퀈())
-                큠큁(1) = strMode
+                mstrOrderSettings(1) = strMode
             End If
 
             If 큠큮 = True Then
-                큠큁(0) = fn.큈()
+                mstrOrderSettings(0) = fn.큈()
             End If
 
             ' Checking 큊 disables three controls and forces slot 10 to fn.퀒(). Unchecking
@@ -243,13 +243,13 @@ Partial Public Class frmUserSettings
                 퀫큸.Enabled = False
                 퀫퀰.Enabled = False
                 퀫큰.Enabled = False
-                큠큁(8) = fn.큈()
-                큠큁(10) = fn.퀒()
+                mstrOrderSettings(8) = fn.큈()
+                mstrOrderSettings(10) = fn.퀒()
             Else
                 퀫큸.Enabled = True
                 퀫퀰.Enabled = True
                 퀫큰.Enabled = True
-                큠큁(8) = fn.퀒()
+                mstrOrderSettings(8) = fn.퀒()
             End If
         End If
 
@@ -260,69 +260,69 @@ Partial Public Class frmUserSettings
 
 #Region " check box event "
     Private Sub 쿾(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim strMode As String = 큠큁(1)
+        Dim strMode As String = mstrOrderSettings(1)
         If strMode.Equals(fn.퀈()) OrElse strMode.Equals(fn.퀈퀉()) Then
             strMode = 큕(fn.퀈(), fn.퀈(), fn.퀈())
-            큠큁(1) = strMode
+            mstrOrderSettings(1) = strMode
         End If
 
         If 큠큮 = True Then
-            큠큁(0) = fn.큈()
+            mstrOrderSettings(0) = fn.큈()
         End If
 
         If 퀫큡.Checked Then
-            큠큁(9) = fn.큈()
+            mstrOrderSettings(9) = fn.큈()
         Else
-            큠큁(9) = fn.퀒()
+            mstrOrderSettings(9) = fn.퀒()
         End If
     End Sub
 
     Private Sub 퀔(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim strMode As String = 큠큁(1)
+        Dim strMode As String = mstrOrderSettings(1)
         If strMode.Equals(fn.퀈()) OrElse strMode.Equals(fn.퀈퀉()) Then
             strMode = 큕(fn.퀈(), fn.퀈(), fn.퀈())
-            큠큁(1) = strMode
+            mstrOrderSettings(1) = strMode
         End If
 
         If 큠큮 = True Then
-            큠큁(0) = fn.큈()
+            mstrOrderSettings(0) = fn.큈()
         End If
 
         ' Slot 11 takes 퀫퀰's text only while 퀫큸 is checked, and otherwise it is reset to fn.퀈().
         If 퀫큸.Checked Then
-            큠큁(11) = 퀫퀰.Text.Trim
+            mstrOrderSettings(11) = 퀫퀰.Text.Trim
         Else
-            큠큁(11) = fn.퀈()
+            mstrOrderSettings(11) = fn.퀈()
         End If
     End Sub
 
 
     Private Sub 퀚(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim strMode As String = 큠큁(1)
+        Dim strMode As String = mstrOrderSettings(1)
         If strMode.Equals(fn.퀈()) OrElse strMode.Equals(fn.퀈퀉()) Then
             strMode = 큕(fn.퀈(), fn.퀈(), fn.퀈())
-            큠큁(1) = strMode
+            mstrOrderSettings(1) = strMode
         End If
 
         If 큠큮 = True Then
-            큠큁(0) = fn.큈()
+            mstrOrderSettings(0) = fn.큈()
         End If
 
         ' Slot 12 follows 퀫큸 the same way slot 11 does.
         If 퀫큸.Checked Then
-            큠큁(12) = 퀫큰.Text.Trim
+            mstrOrderSettings(12) = 퀫큰.Text.Trim
         Else
-            큠큁(12) = fn.퀈()
+            mstrOrderSettings(12) = fn.퀈()
         End If
     End Sub
 #End Region
 
 #Region " Disclosed Qty Event"
     Private Sub 퀎(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim strMode As String = 큠큁(1)
+        Dim strMode As String = mstrOrderSettings(1)
         If strMode.Equals(fn.퀈()) OrElse strMode.Equals(fn.퀈퀉()) Then
             strMode = 큕(fn.퀈(), fn.퀈(), fn.퀈())
-            큠큁(1) = strMode
+            mstrOrderSettings(1) = strMode
         End If
         Dim strResult As String
         Dim Id As String = fn.큓큸()
@@ -340,96 +340,96 @@ Partial Public Class frmUserSettings
         End If
 
         If 큠큮 = True Then
-            큠큁(0) = fn.큈()
+            mstrOrderSettings(0) = fn.큈()
         End If
-        큠큁(18) = 퀫퀏.Text.Trim
+        mstrOrderSettings(18) = 퀫퀏.Text.Trim
     End Sub
 
 #End Region
 
 #Region " Time in force event"
     Private Sub 퀿(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim strMode As String = 큠큁(1)
+        Dim strMode As String = mstrOrderSettings(1)
         If strMode.Equals(fn.퀈()) OrElse strMode.Equals(fn.퀈퀉()) Then
             strMode = 큕(fn.퀈(), fn.퀈(), fn.퀈())
-            큠큁(1) = strMode
+            mstrOrderSettings(1) = strMode
         End If
 
 
         If 큠큮 = True Then
-            큠큁(0) = fn.큈()
+            mstrOrderSettings(0) = fn.큈()
         End If
-        큠큁(27) = 퀫퀪.Text.Trim
+        mstrOrderSettings(27) = 퀫퀪.Text.Trim
     End Sub
 #End Region
 
 #Region " controllability event"
     Private Sub 큆(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim strMode As String = 큠큁(1)
+        Dim strMode As String = mstrOrderSettings(1)
         If strMode.Equals(fn.퀈()) OrElse strMode.Equals(fn.퀈퀉()) Then
             strMode = 큕(fn.퀈(), fn.퀈(), fn.퀈())
-            큠큁(1) = strMode
+            mstrOrderSettings(1) = strMode
         End If
 
 
         If 큠큮 = True Then
-            큠큁(0) = fn.큈()
+            mstrOrderSettings(0) = fn.큈()
         End If
-        큠큁(26) = 퀫퀢.Text.Trim
+        mstrOrderSettings(26) = 퀫퀢.Text.Trim
     End Sub
 #End Region
 
 #Region " AccountType event"
     Private Sub 큤(ByVal sender As Object, ByVal e As System.EventArgs)
         ' This guard only skips an empty array. A non-empty one must still reach index 28.
-        If 큠큁.Length > 0 Then
-            Dim strMode As String = 큠큁(1)
+        If mstrOrderSettings.Length > 0 Then
+            Dim strMode As String = mstrOrderSettings(1)
             If strMode.Equals(fn.퀈()) OrElse strMode.Equals(fn.퀈퀉()) Then
                 strMode = 큕(fn.퀈(), fn.퀈(), fn.퀈())
-                큠큁(1) = strMode
+                mstrOrderSettings(1) = strMode
             End If
 
 
             If 큠큮 = True Then
-                큠큁(0) = fn.큈()
+                mstrOrderSettings(0) = fn.큈()
             End If
-            큠큁(28) = 퀫큫.Text.Trim
+            mstrOrderSettings(28) = 퀫큫.Text.Trim
         End If
     End Sub
 #End Region
 
 #Region " order category event"
     Private Sub 퀙(ByVal sender As Object, ByVal e As System.EventArgs)
-        If 큠큁.Length > 0 Then
-            Dim strMode As String = 큠큁(1)
+        If mstrOrderSettings.Length > 0 Then
+            Dim strMode As String = mstrOrderSettings(1)
             If strMode.Equals(fn.퀈()) OrElse strMode.Equals(fn.퀈퀉()) Then
                 strMode = 큕(fn.퀈(), fn.퀈(), fn.퀈())
-                큠큁(1) = strMode
+                mstrOrderSettings(1) = strMode
             End If
 
 
             If 큠큮 = True Then
-                큠큁(0) = fn.큈()
+                mstrOrderSettings(0) = fn.큈()
             End If
-            큠큁(29) = 퀯.Text.Trim
+            mstrOrderSettings(29) = 퀯.Text.Trim
         End If
     End Sub
 #End Region
 
 #Region " Order Type event"
     Private Sub 큙(ByVal sender As Object, ByVal e As System.EventArgs)
-        If 큠큁.Length > 0 Then
-            Dim strMode As String = 큠큁(1)
+        If mstrOrderSettings.Length > 0 Then
+            Dim strMode As String = mstrOrderSettings(1)
             If strMode.Equals(fn.퀈()) OrElse strMode.Equals(fn.퀈퀉()) Then
                 strMode = 큕(fn.퀈(), fn.퀈(), fn.퀈())
-                큠큁(1) = strMode
+                mstrOrderSettings(1) = strMode
             End If
 
 
             If 큠큮 = True Then
-                큠큁(0) = fn.큈()
+                mstrOrderSettings(0) = fn.큈()
             End If
-            큠큁(30) = 퀫큣.Text.Trim
+            mstrOrderSettings(30) = 퀫큣.Text.Trim
         End If
     End Sub
 #End Region
@@ -449,32 +449,32 @@ Partial Public Class frmUserSettings
     ''' rather than text.
     ''' </summary>
     Private Sub 퀘큪()
-        If 큠큁.Length > 0 Then
-            Dim strMode As String = 큠큁(1)
+        If mstrOrderSettings.Length > 0 Then
+            Dim strMode As String = mstrOrderSettings(1)
             If strMode.Equals(fn.퀈()) OrElse strMode.Equals(fn.퀈퀉()) Then
                 strMode = 큕(fn.퀈(), fn.퀈(), fn.퀈())
-                큠큁(1) = strMode
+                mstrOrderSettings(1) = strMode
             End If
 
             If 큠큮 = True Then
-                큠큁(0) = fn.큈()
+                mstrOrderSettings(0) = fn.큈()
             End If
-            큠큁(25) = 퀫퀉.SubUserBackOfficeId
+            mstrOrderSettings(25) = 퀫퀉.SubUserBackOfficeId
         End If
     End Sub
 
     Private Sub 큳(ByVal sender As Object, ByVal e As System.EventArgs)
-        If 큠큁.Length > 0 Then
-            Dim strMode As String = 큠큁(1)
+        If mstrOrderSettings.Length > 0 Then
+            Dim strMode As String = mstrOrderSettings(1)
             If strMode.Equals(fn.퀈()) OrElse strMode.Equals(fn.퀈퀉()) Then
                 strMode = 큕(fn.퀈(), fn.퀈(), fn.퀈())
-                큠큁(1) = strMode
+                mstrOrderSettings(1) = strMode
             End If
 
             If 큠큮 = True Then
-                큠큁(0) = fn.큈()
+                mstrOrderSettings(0) = fn.큈()
             End If
-            큠큁(22) = 퀫큱.Text.Trim
+            mstrOrderSettings(22) = 퀫큱.Text.Trim
         End If
     End Sub
 
@@ -488,11 +488,11 @@ Partial Public Class frmUserSettings
         End If
     End Sub
     Private Sub 큪(ByVal sender As Object, ByVal e As System.EventArgs)
-        If 큠큁.Length > 0 Then
-            Dim strMode As String = 큠큁(1)
+        If mstrOrderSettings.Length > 0 Then
+            Dim strMode As String = mstrOrderSettings(1)
             If strMode.Equals(fn.퀈()) OrElse strMode.Equals(fn.퀈퀉()) Then
                 strMode = 큕(fn.퀈(), fn.퀈(), fn.퀈())
-                큠큁(1) = strMode
+                mstrOrderSettings(1) = strMode
             End If
 
             ' Empty text skips the range checks and is stored as empty in slot 20.
@@ -517,30 +517,30 @@ Partial Public Class frmUserSettings
             End If
 
             If 큠큮 = True Then
-                큠큁(0) = fn.큈()
+                mstrOrderSettings(0) = fn.큈()
             End If
-            큠큁(20) = 퀫큷.Text.Trim
+            mstrOrderSettings(20) = 퀫큷.Text.Trim
         End If
     End Sub
 #End Region
 
 #Region " allow traling event"
     Private Sub 퀽(ByVal sender As Object, ByVal e As System.EventArgs)
-        If 큠큁.Length > 0 Then
-            Dim strMode As String = 큠큁(1)
+        If mstrOrderSettings.Length > 0 Then
+            Dim strMode As String = mstrOrderSettings(1)
             If strMode.Equals(fn.퀈()) OrElse strMode.Equals(fn.퀈퀉()) Then
                 strMode = 큕(fn.퀈(), fn.퀈(), fn.퀈())
-                큠큁(1) = strMode
+                mstrOrderSettings(1) = strMode
             End If
 
             If 큠큮 = True Then
-                큠큁(0) = fn.큈()
+                mstrOrderSettings(0) = fn.큈()
             End If
 
             If 퀫큥.Checked Then
-                큠큁(14) = fn.큈()
+                mstrOrderSettings(14) = fn.큈()
             Else
-                큠큁(14) = fn.퀒()
+                mstrOrderSettings(14) = fn.퀒()
             End If
         End If
     End Sub
@@ -548,21 +548,21 @@ Partial Public Class frmUserSettings
 
 #Region " show trail stoploss event"
     Private Sub 큈(ByVal sender As Object, ByVal e As System.EventArgs)
-        If 큠큁.Length > 0 Then
-            Dim strMode As String = 큠큁(1)
+        If mstrOrderSettings.Length > 0 Then
+            Dim strMode As String = mstrOrderSettings(1)
             If strMode.Equals(fn.퀈()) OrElse strMode.Equals(fn.퀈퀉()) Then
                 strMode = 큕(fn.퀈(), fn.퀈(), fn.퀈())
-                큠큁(1) = strMode
+                mstrOrderSettings(1) = strMode
             End If
 
             If 큠큮 = True Then
-                큠큁(0) = fn.큈()
+                mstrOrderSettings(0) = fn.큈()
             End If
 
             If 퀫큔.Checked Then
-                큠큁(13) = fn.큈()
+                mstrOrderSettings(13) = fn.큈()
             Else
-                큠큁(13) = fn.퀒()
+                mstrOrderSettings(13) = fn.퀒()
             End If
         End If
     End Sub
@@ -570,21 +570,21 @@ Partial Public Class frmUserSettings
 
 #Region " trailing totarget event"
     Private Sub 큘(ByVal sender As Object, ByVal e As System.EventArgs)
-        If 큠큁.Length > 0 Then
-            Dim strMode As String = 큠큁(1)
+        If mstrOrderSettings.Length > 0 Then
+            Dim strMode As String = mstrOrderSettings(1)
             If strMode.Equals(fn.퀈()) OrElse strMode.Equals(fn.퀈퀉()) Then
                 strMode = 큕(fn.퀈(), fn.퀈(), fn.퀈())
-                큠큁(1) = strMode
+                mstrOrderSettings(1) = strMode
             End If
 
             If 큠큮 = True Then
-                큠큁(0) = fn.큈()
+                mstrOrderSettings(0) = fn.큈()
             End If
 
             If 퀫퀾.Checked Then
-                큠큁(15) = fn.큈()
+                mstrOrderSettings(15) = fn.큈()
             Else
-                큠큁(15) = fn.퀒()
+                mstrOrderSettings(15) = fn.퀒()
             End If
         End If
     End Sub
@@ -592,21 +592,21 @@ Partial Public Class frmUserSettings
 
 #Region " show ser to default"
     Private Sub 퀕(ByVal sender As Object, ByVal e As System.EventArgs)
-        If 큠큁.Length > 0 Then
-            Dim strMode As String = 큠큁(1)
+        If mstrOrderSettings.Length > 0 Then
+            Dim strMode As String = mstrOrderSettings(1)
             If strMode.Equals(fn.퀈()) OrElse strMode.Equals(fn.퀈퀉()) Then
                 strMode = 큕(fn.퀈(), fn.퀈(), fn.퀈())
-                큠큁(1) = strMode
+                mstrOrderSettings(1) = strMode
             End If
 
             If 큠큮 = True Then
-                큠큁(0) = fn.큈()
+                mstrOrderSettings(0) = fn.큈()
             End If
             ' Slot 16 follows 퀫퀨 with the same fn.큈()/fn.퀒() pair.
             If 퀫퀨.Checked Then
-                Me.큠큁(16) = fn.큈()
+                Me.mstrOrderSettings(16) = fn.큈()
             Else
-                Me.큠큁(16) = fn.퀒()
+                Me.mstrOrderSettings(16) = fn.퀒()
             End If
         End If
     End Sub
@@ -652,15 +652,15 @@ Partial Public Class frmUserSettings
 
 #Region " show group market"
     Private Sub 퀡(ByVal sender As Object, ByVal e As System.EventArgs)
-        If 큠큁.Length > 0 Then
-            Dim strMode As String = 큠큁(1)
+        If mstrOrderSettings.Length > 0 Then
+            Dim strMode As String = mstrOrderSettings(1)
             If strMode.Equals(fn.퀈()) OrElse strMode.Equals(fn.퀈퀉()) Then
                 strMode = 큕(fn.퀈(), fn.퀈(), fn.퀈())
-                큠큁(1) = strMode
+                mstrOrderSettings(1) = strMode
             End If
 
             If 큠큮 = True Then
-                큠큁(0) = fn.큈()
+                mstrOrderSettings(0) = fn.큈()
             End If
             ' 퀫큱 and 퀫퀉 are kept mutually exclusive. Unchecking also clears 퀫큱's text.
             If 퀘퀫.Checked Then
@@ -674,15 +674,15 @@ Partial Public Class frmUserSettings
         End If
     End Sub
     Private Sub 퀴(ByVal sender As Object, ByVal e As System.EventArgs)
-        If 큠큁.Length > 0 Then
-            Dim strMode As String = 큠큁(1)
+        If mstrOrderSettings.Length > 0 Then
+            Dim strMode As String = mstrOrderSettings(1)
             If strMode.Equals(fn.퀈()) OrElse strMode.Equals(fn.퀈퀉()) Then
                 strMode = 큕(fn.퀈(), fn.퀈(), fn.퀈())
-                큠큁(1) = strMode
+                mstrOrderSettings(1) = strMode
             End If
 
             If 큠큮 = True Then
-                큠큁(0) = fn.큈()
+                mstrOrderSettings(0) = fn.큈()
             End If
             ' This mirrors 퀡 for 퀘큕, but does not clear 퀫큱's text when it is disabled.
             If 퀘큕.Checked Then

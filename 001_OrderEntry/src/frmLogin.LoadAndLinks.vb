@@ -107,7 +107,7 @@ Partial Public Class frmLogin
 
             strCheckSum = LogoFilePath
 
-            strResponse = removeChars(Constants.RequestTypeKey.GET_DATA_COMMON_CLASS, strInputParamArr, strInputValueArr, strCheckSum, False)
+            strResponse = SendHTTPRequest(Constants.RequestTypeKey.GET_DATA_COMMON_CLASS, strInputParamArr, strInputValueArr, strCheckSum, False)
 
             Dim RecordHelper As RecordHelper
             RecordHelper = New RecordHelper(strResponse)
@@ -307,7 +307,7 @@ Partial Public Class frmLogin
         Application.DoEvents()
         Invalidate()
 
-        SetTimer(Me, 8.25D)
+        SetFontSize(Me, 8.25D)
 
 
         Me.KeyPreview = True
@@ -592,7 +592,7 @@ Partial Public Class frmLogin
         End If
 
 
-        Dim strResponse As String = removeChars(Constants.RequestTypeKey._2FA_Authentication, mstrParameterNames1, mstrParameterValues1, False, Nothing, False, Constants.EMPTY_STRING)
+        Dim strResponse As String = SendHTTPRequest(Constants.RequestTypeKey._2FA_Authentication, mstrParameterNames1, mstrParameterValues1, False, Nothing, False, Constants.EMPTY_STRING)
 
         Dim RecordHelper As RecordHelper
 
@@ -675,7 +675,7 @@ Partial Public Class frmLogin
         strInputValueArr(0) = txtLoginId.Text
 
         ' The login id is sent under the MobileNumber name.
-        strResponse = removeChars(Constants.RequestTypeKey.CHANGE_CUSTOMER_ID, strInputParamArr, strInputValueArr, False, Nothing, False, Constants.EMPTY_STRING)
+        strResponse = SendHTTPRequest(Constants.RequestTypeKey.CHANGE_CUSTOMER_ID, strInputParamArr, strInputValueArr, False, Nothing, False, Constants.EMPTY_STRING)
         Dim RecordHelper As RecordHelper
         RecordHelper = New RecordHelper(strResponse)
         If RecordHelper.getField(0, 0) = Constants.General.SUCCESS_FLAG Then

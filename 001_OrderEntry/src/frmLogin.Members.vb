@@ -212,15 +212,12 @@ Partial Public Class frmLogin
     Private Function SendHTTPRequest(ByVal pstrServlet As String, ByVal pstrNames As String(), ByVal pstrValues As String(), ByVal pblnThread As Boolean, ByVal pobjHandler As Object, ByVal pblnCompressed As Boolean, ByVal pstrExtra As String) As String
         Return GetDataFromServer(pstrServlet, pstrNames, pstrValues, pblnThread, pobjHandler, pblnCompressed, pstrExtra)
     End Function
-    Private Function removeChars(ByVal pstrServlet As String, ByVal pstrNames As String(), ByVal pstrValues As String(), ByVal pblnThread As Boolean, ByVal pobjHandler As Object, ByVal pblnCompressed As Boolean, ByVal pstrExtra As String) As String
-        Return SendHTTPRequest(pstrServlet, pstrNames, pstrValues, pblnThread, pobjHandler, pblnCompressed, pstrExtra)
-    End Function
     ''' <summary>The logo check's request, with the logo file's checksum as its last value.</summary>
-    Private Function removeChars(ByVal pstrServlet As String, ByVal pstrNames As String(), ByVal pstrValues As String(), ByVal pstrCheckSum As String, ByVal pblnThread As Boolean) As String
+    Private Function SendHTTPRequest(ByVal pstrServlet As String, ByVal pstrNames As String(), ByVal pstrValues As String(), ByVal pstrCheckSum As String, ByVal pblnThread As Boolean) As String
         Return SendHTTPRequest(pstrServlet, pstrNames, pstrValues, pblnThread, Nothing, False, pstrCheckSum)
     End Function
     ''' <summary>The font of the window's controls.</summary>
-    Private Sub SetTimer(ByVal pobjForm As Form, ByVal pdecFontSize As Decimal)
+    Private Sub SetFontSize(ByVal pobjForm As Form, ByVal pdecFontSize As Decimal)
         pobjForm.Font = New Font(pobjForm.Font.FontFamily, CSng(pdecFontSize))
     End Sub
     Private Sub SetBackgroundImage(ByVal pstrImageFileName As String)

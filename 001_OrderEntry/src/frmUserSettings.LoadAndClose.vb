@@ -97,9 +97,9 @@ Partial Class frmUserSettings
 
 
         ' The login id control receives the login details only when they exist.
-        If Not gblnUserLogin.LoginDetails Is Nothing Then
+        If Not gobjUtilityLoginDetails Is Nothing Then
             ' Update Store user id Early on
-            cmpLoginId.LoginDetails = gblnUserLogin.LoginDetails
+            cmpLoginId.LoginDetails = gobjUtilityLoginDetails
         End If
 
         gobjUtilityEMS.FillExchangeCombo(cmbStartupExchange, False)
@@ -234,13 +234,13 @@ Partial Class frmUserSettings
         ' NumericUpDown.Value throws ArgumentOutOfRangeException outside the control's
         ' Minimum..Maximum range. The static search durations take effect now, on load, not on
         ' save.
-        numScripSearchIntervalInMilliSeconds.Value = CInt(gblnScripSearchDuration)
-        MultiLegMW.MultiLegMW.ScripSearchDuration = CInt(gblnScripSearchDuration)
+        numScripSearchIntervalInMilliSeconds.Value = CInt(glngScripSearchTimeDelayInMilliSeconds)
+        MultiLegMW.MultiLegMW.ScripSearchDuration = CInt(glngScripSearchTimeDelayInMilliSeconds)
 
-        numUserSearchIntervalInMilliSeconds.Value = CInt(gblnCmbUsersSearchDelay)
+        numUserSearchIntervalInMilliSeconds.Value = CInt(glngUserSearchTimeDelayInMilliSeconds)
         ' Search delay and search-field flags are pushed into the static members of
         ' LoginBackOfficeIdControl as soon as the screen opens.
-        LoginBackOfficeIdControl.BackOffice.UserSearchDelay = CInt(gblnCmbUsersSearchDelay)
+        LoginBackOfficeIdControl.BackOffice.UserSearchDelay = CInt(glngUserSearchTimeDelayInMilliSeconds)
 
         LoginBackOfficeIdControl.User.SearchByLoginId = gblnSearchByLoginId
         chkSearchByLoginId.Checked = gblnSearchByLoginId

@@ -102,42 +102,10 @@ Partial Public Class frmUserSettings
     End Property
 
     ''' <summary>
-    ''' The settings that the program keeps for the user under its own names (the search delays, the
-    ''' search fields of the user search, the option calculator's rates, the windows in tabs, the
+    ''' The settings that the program keeps for the user under its own names (the search fields
+    ''' of the user search, the option calculator's rates, the windows in tabs, the
     ''' windows' places, the coloured lists), read by the program at the login and by its screens.
     ''' </summary>
-    Friend Shared Property gblnScripSearchDuration As Long
-        Get
-            Return glngScripSearchTimeDelayInMilliSeconds
-        End Get
-        Set(ByVal value As Long)
-            glngScripSearchTimeDelayInMilliSeconds = value
-        End Set
-    End Property
-    Friend Shared Property InstantSeachDuration As Long
-        Get
-            Return glngScripSearchTimeDelayInMilliSeconds
-        End Get
-        Set(ByVal value As Long)
-            glngScripSearchTimeDelayInMilliSeconds = value
-        End Set
-    End Property
-    Friend Shared Property gblnCmbUsersSearchDelay As Long
-        Get
-            Return glngUserSearchTimeDelayInMilliSeconds
-        End Get
-        Set(ByVal value As Long)
-            glngUserSearchTimeDelayInMilliSeconds = value
-        End Set
-    End Property
-    Friend Shared Property UserSearchDuration As Long
-        Get
-            Return glngUserSearchTimeDelayInMilliSeconds
-        End Get
-        Set(ByVal value As Long)
-            glngUserSearchTimeDelayInMilliSeconds = value
-        End Set
-    End Property
     Friend Shared Property SearchByLoginId As Boolean
         Get
             Return gblnSearchByLoginId
@@ -209,18 +177,6 @@ Partial Public Class frmUserSettings
             Return gobjUtilityLoginDetails
         End Get
     End Property
-    Friend Shared ReadOnly Property objBackOffice As Utilities.UtilitiesHelper.UtilityLoginDetails
-        Get
-            Return gobjUtilityLoginDetails
-        End Get
-    End Property
-    Friend NotInheritable Class gblnUserLogin
-        Public Shared ReadOnly Property LoginDetails As Utilities.UtilitiesHelper.UtilityLoginDetails
-            Get
-                Return gobjUtilityLoginDetails
-            End Get
-        End Property
-    End Class
     ''' <summary>The user's settings database, where the order settings are saved.</summary>
     Friend Shared ReadOnly Property OrderSettings As Finisar.SQLite.SQLiteConnection
         Get

@@ -282,10 +282,10 @@ Partial Public Class frmUserSettings
 
             'EnableinstantSearch
             InstantSearchEnabled = chkScriptSearch.Checked
-            InstantSeachDuration = nmbInstnSearchDuration.Value
-            UserSearchDuration = nmbUserSearchDelay.Value
+            glngScripSearchTimeDelayInMilliSeconds = nmbInstnSearchDuration.Value
+            glngUserSearchTimeDelayInMilliSeconds = nmbUserSearchDelay.Value
 
-            LoginBackOfficeIdControl.BackOffice.UserSearchDelay = UserSearchDuration
+            LoginBackOfficeIdControl.BackOffice.UserSearchDelay = glngUserSearchTimeDelayInMilliSeconds
             SearchByLoginId = chkSearchByLoginId.Checked
             LoginBackOfficeIdControl.User.SearchByLoginId = SearchByLoginId
             SearchByFirstName = chkSearchByFirstName.Checked
@@ -294,7 +294,7 @@ Partial Public Class frmUserSettings
             LoginBackOfficeIdControl.User.SearchByLastName = SearchByLastName
 
 
-            MultiLegMW.MultiLegMW.ScripSearchDuration = InstantSeachDuration
+            MultiLegMW.MultiLegMW.ScripSearchDuration = glngScripSearchTimeDelayInMilliSeconds
 
 
             ' The search colours are stored only while instant search is off. Otherwise the
@@ -354,11 +354,11 @@ Partial Public Class frmUserSettings
             ' The colour controllers are rebuilt before the list settings are saved, with the
             ' third argument set from book or portfolio mode.
             If enableBook OrElse enablePortfolio Then
-                RenmeRioListview.ObjectListView.ListColorController = New MyColorConfiguration.ColorController(objBackOffice.UserId, Application.StartupPath, True)
-                InheritedList.InheritedList.ListColorController = New MyColorConfiguration.ColorController(objBackOffice.UserId, Application.StartupPath, True)
+                RenmeRioListview.ObjectListView.ListColorController = New MyColorConfiguration.ColorController(gobjUtilityLoginDetails.UserId, Application.StartupPath, True)
+                InheritedList.InheritedList.ListColorController = New MyColorConfiguration.ColorController(gobjUtilityLoginDetails.UserId, Application.StartupPath, True)
             Else
-                RenmeRioListview.ObjectListView.ListColorController = New MyColorConfiguration.ColorController(objBackOffice.UserId, Application.StartupPath, False)
-                InheritedList.InheritedList.ListColorController = New MyColorConfiguration.ColorController(objBackOffice.UserId, Application.StartupPath, False)
+                RenmeRioListview.ObjectListView.ListColorController = New MyColorConfiguration.ColorController(gobjUtilityLoginDetails.UserId, Application.StartupPath, False)
+                InheritedList.InheritedList.ListColorController = New MyColorConfiguration.ColorController(gobjUtilityLoginDetails.UserId, Application.StartupPath, False)
             End If
             RenmeRioListview.ObjectListView.IsChangeColorSetting = True
             If enableBook OrElse enablePortfolio Then
@@ -376,7 +376,7 @@ Partial Public Class frmUserSettings
                 ' are included.
                 SaveOrderSettingsMap()
                 SavePortfolioSettings()
-                UserSettings.SetOrderSettingsForKey(OrderSettings, objBackOffice.UserId, "OrderSettings")
+                UserSettings.SetOrderSettingsForKey(OrderSettings, gobjUtilityLoginDetails.UserId, "OrderSettings")
             End If
 
             If isThemeChanged Then

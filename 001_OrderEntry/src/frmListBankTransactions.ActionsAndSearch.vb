@@ -538,12 +538,12 @@ Partial Public Class frmListBankTransactions
         ElseIf intSelectedItemCount > 1 Then
             ShowMessage(Me, SEL_CHCK_BOX, gstrMyTitle, Me.Text, MessageBoxIcon.Information)
         Else
-            ' Column 퀡큫 must hold text that converts with CLng. Non-blank text that does not
+            ' Column mshtTransIdColumnIndex must hold text that converts with CLng. Non-blank text that does not
             ' convert throws here.
-            If (lvsi.SubItems(퀡큫).Text.Trim <> FunctionODNO.EMPTY) Then
+            If (lvsi.SubItems(mshtTransIdColumnIndex).Text.Trim <> FunctionODNO.EMPTY) Then
                 ' RaiseEvent runs the handlers before ListFunds, so the list is refreshed only
                 ' after the resend request has been handed over.
-                RaiseEvent ResendTransEvent(CLng(lvsi.SubItems(퀡큫).Text.Trim))
+                RaiseEvent ResendTransEvent(CLng(lvsi.SubItems(mshtTransIdColumnIndex).Text.Trim))
                 ListFunds()
             Else
                 ShowMessage(Me, Constants.Messages.INVALID_LOCAL_REF_NO, gstrMyTitle, Me.Text, MessageBoxIcon.Information)

@@ -681,9 +681,9 @@ Partial Public Class frmListBankTransactions
 
         Dim strOrderNumber As String
         If CombinedListView.SelectedItems.Count > Constants.General.ZERO Then
-            If 퀡퀊 > -1 Then
+            If mshtOrderNumberColumnIndex > -1 Then
                 ' Only the first selected row is used, even when several rows are selected.
-                strOrderNumber = CombinedListView.SelectedItems(0).GetValue(퀡퀊).ToString
+                strOrderNumber = CombinedListView.SelectedItems(0).GetValue(mshtOrderNumberColumnIndex).ToString
                 If strOrderNumber IsNot Nothing AndAlso strOrderNumber.Trim.Length > ZERO Then
                     ' Blank order numbers are not copied. Data placed this way without the copy
                     ' flag does not stay on the clipboard after the application exits.

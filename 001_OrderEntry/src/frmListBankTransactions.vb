@@ -55,10 +55,10 @@ Partial Public Class frmListBankTransactions
     Private 퀡큑 As Short
     Private 퀡퀩 As Short
     Private 퀡큧 As Short
-    Private 퀡큫 As Short
+    Private mshtTransIdColumnIndex As Short
     Private 퀡퀪 As Short
     Private 퀡퀢 As Short
-    Private 퀡퀊 As Short
+    Private mshtOrderNumberColumnIndex As Short
     Private 퀡퀥 As Short
     Private mshtTotalQtyColumnIndex As Short
     Private mshtTotalPendingQtyColumnIndex As Short
@@ -88,14 +88,14 @@ Partial Public Class frmListBankTransactions
         퀡큚 = CType(lobjList.GetColumnIndex(a.fn.큢()), Short)
         퀡퀃 = CType(lobjList.GetColumnIndex(a.fn.퀦퀇()), Short)
         퀡퀼 = CType(lobjList.GetColumnIndex(a.fn.퀐퀶()), Short)
-        퀡큫 = CType(lobjList.GetColumnIndex(a.fn.클퀽()), Short)
+        mshtTransIdColumnIndex = CType(lobjList.GetColumnIndex(a.fn.클퀽()), Short)
         퀡퀩 = CType(lobjList.GetColumnIndex(a.fn.쿼큓()), Short)
         퀡퀑 = CType(lobjList.GetColumnIndex(a.fn.퀀쿼()), Short)
         퀡큷 = CType(lobjList.GetColumnIndex(a.fn.큵큑()), Short)
         퀡큑 = CType(lobjList.GetColumnIndex(a.fn.큵퀩()), Short)
         퀡퀪 = CType(lvBankTrans.GetColumnIndex(a.fn.퀦큒()), Short)
         퀡퀢 = CType(lobjList.GetColumnIndex(a.fn.퀈퀄()), Short)
-        퀡퀊 = CType(lobjList.GetColumnIndex(a.fn.퀦쿻()), Short)
+        mshtOrderNumberColumnIndex = CType(lobjList.GetColumnIndex(a.fn.퀦쿻()), Short)
         퀡퀥 = CType(lobjList.GetColumnIndex(a.fn.퀦쿿().ToUpper()), Short)
         lobjList = Nothing
     End Sub

@@ -78,17 +78,17 @@ Partial Public Class frmListNetPosition
             Else
                 StrAfterDec = StrAfterDec.Substring(0, decimalPosition)
             End If
-            Dim strInt As Double = 0
+            Dim dblIntegerPart As Double = 0
             If splitWord >= 0 Then
-                strInt = CDbl(Value.ToString().Substring(0, splitWord))
+                dblIntegerPart = CDbl(Value.ToString().Substring(0, splitWord))
             Else
-                strInt = Value
+                dblIntegerPart = Value
             End If
-            splitWord = strInt.ToString.IndexOf(FTConstants.PERIOD)
+            splitWord = dblIntegerPart.ToString.IndexOf(FTConstants.PERIOD)
             Dim Result As String = FTConstants.EMPTY_STRING
             ' Result stays empty when the integer part's own text contains PERIOD.
             If splitWord = -1 Then
-                Result = If(Value < 0 AndAlso strInt = 0, "-" & FTConstants.ZERO, strInt.ToString()) & FTConstants.PERIOD & StrAfterDec
+                Result = If(Value < 0 AndAlso dblIntegerPart = 0, "-" & FTConstants.ZERO, dblIntegerPart.ToString()) & FTConstants.PERIOD & StrAfterDec
             End If
             Return Result
         Catch ex As Exception
@@ -200,7 +200,7 @@ Partial Public Class frmListNetPosition
             Dim strQuoteExchToken As String
             Dim colHeaderExchToken As String
             Dim intExchangeId As Integer
-            Dim strExchangeToken As Integer
+            Dim intExchangeToken As Integer
 
             Dim arrExchange() As String = New String(DirectCast(GetListView(), FasTradeListview.ObjectListView).Items.Count - 1) {}
             Dim arrExchangeToken() As String = New String(DirectCast(GetListView(), FasTradeListview.ObjectListView).Items.Count - 1) {}
@@ -231,7 +231,7 @@ Partial Public Class frmListNetPosition
                         intExchangeId = CInt(utilitiesModule.GetUtilities.GetExchangeId(arrExchange(i)))
                         ' A non-numeric token throws here. The outer Catch logs it, and no message
                         ' is sent for the whole selection.
-                        strExchangeToken = CInt(arrExchangeToken(i))
+                        intExchangeToken = CInt(arrExchangeToken(i))
                         Dim strExchange As String = arrExchange(i)
                         If strExchange.Trim <> Nothing OrElse strExchange <> FTConstants.EMPTY_STRING Then
                             Select Case strExchange.ToUpper
@@ -246,7 +246,7 @@ Partial Public Class frmListNetPosition
                                     ' column value and an NSE key from the MTF_BUY_QTY value, each
                                     ' as value, exchange and token joined by DOL. The check query
                                     ' is token, value and exchange joined by PIPE.
-                                    strToken = arrEXDet(i) & FTConstants.DOL & Constants.General.EX_ZALVITRO_VALUE & FTConstants.DOL & CStr(strExchangeToken)
+                                    strToken = arrEXDet(i) & FTConstants.DOL & Constants.General.EX_ZALVITRO_VALUE & FTConstants.DOL & CStr(intExchangeToken)
                                     strQuery = arrExchangeToken(i) & FTConstants.PIPE & arrEXDet(i) & FTConstants.PIPE & Constants.General.EX_ZALVITRO
 
                                     If Not mTokenColl.Contains(strToken.Trim()) Then
@@ -277,7 +277,7 @@ Partial Public Class frmListNetPosition
                                         Continue For
                                     End If
 
-                                    strToken = arrNSETrdExc(i) & FTConstants.DOL & Constants.General.EX_NSE_VALUE & FTConstants.DOL & CStr(strExchangeToken)
+                                    strToken = arrNSETrdExc(i) & FTConstants.DOL & Constants.General.EX_NSE_VALUE & FTConstants.DOL & CStr(intExchangeToken)
                                     strQuery = arrExchangeToken(i) & FTConstants.PIPE & arrNSETrdExc(i) & FTConstants.PIPE & Constants.General.EX_NSE
 
                                     If Not mTokenColl.Contains(strToken.Trim()) Then
@@ -298,7 +298,7 @@ Partial Public Class frmListNetPosition
                                     If arrInstType(i) Is Nothing OrElse arrInstType(i) = String.Empty Then Continue For
                                     ' Other exchanges key on the SEGMENT value and the numeric
                                     ' exchange id: segment, id and token joined by DOL.
-                                    strQuoteExchToken = arrInstType(i) & FTConstants.DOL & CStr(intExchangeId) & FTConstants.DOL & CStr(strExchangeToken)
+                                    strQuoteExchToken = arrInstType(i) & FTConstants.DOL & CStr(intExchangeId) & FTConstants.DOL & CStr(intExchangeToken)
                                     colHeaderExchToken = arrExchangeToken(i) & FTConstants.PIPE & arrInstType(i) & FTConstants.PIPE & arrExchange(i)
 
                                     If Not mTokenColl.Contains(strQuoteExchToken.Trim()) Then
@@ -424,9 +424,9 @@ Partial Public Class frmListNetPosition
 
                 ' A non-numeric instrument type throws here. The inner Catch then skips every
                 ' settlement-day check and keeps the result of the search-field checks.
-                Dim strInstType As Integer = CInt(rh.getField(0, 8))
+                Dim intInstType As Integer = CInt(rh.getField(0, 8))
 
-                If ((Constants.General.MKT_EQUITY_VALUE = strMarket) OrElse (Constants.General.MKT_EGR_VALUE = strMarket)) AndAlso (strInstType <> 15 AndAlso strInstType <> 16) Then
+                If ((Constants.General.MKT_EQUITY_VALUE = strMarket) OrElse (Constants.General.MKT_EGR_VALUE = strMarket)) AndAlso (intInstType <> 15 AndAlso intInstType <> 16) Then
                     parSifNetBuyQtyColValue = CLng(rh.getField(0, 17))
                     parSifNetSellQtyColValue = CLng(rh.getField(0, 19))
 
@@ -474,7 +474,7 @@ Partial Public Class frmListNetPosition
                     ' Outside the equity and EGR markets, and for instrument types 15 and 16
                     ' inside them, the day rule depends on the instrument type alone. Types not
                     ' listed here are never hidden by the day selection.
-                    Select Case strInstType
+                    Select Case intInstType
                         Case 10, 11, 12, 13, 14
                             If UCase(GetCurrentContext().SelectDay) = FTConstants.T_PLUS_1 Then
                                 Filter = False

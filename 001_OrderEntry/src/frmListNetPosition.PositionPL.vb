@@ -95,11 +95,11 @@ Partial Public Class frmListNetPosition
             Dim SSPrice As Double = 0.0
 
             Dim lngAvgBQty As Integer = 0
-            Dim lngAvgBPrice As Double = 0.0
+            Dim dblBuyAmount As Double = 0.0
             Dim strBuyAvgPrice As String = ""
             Dim BPL As Double = 0.0
             Dim lngAvgSQty As Integer = 0
-            Dim lngAvgSPrice As Double = 0.0
+            Dim dblSellAmount As Double = 0.0
             Dim strSellAvgPrice As String = ""
             Dim SPL As Double = 0.0
             Dim strBuyQty As String = ""
@@ -180,7 +180,7 @@ Partial Public Class frmListNetPosition
                 If IsNumeric(lngAvgBQty) AndAlso lngAvgBQty > 0 Then
                     lngAvgBQty += mlngSDNetQty
                     If IsNumeric(strBuyAmount) AndAlso CDbl(strBuyAmount) > 0 Then
-                        lngAvgBPrice = CDbl(strBuyAmount) + mdblSDNetAmount * 0.0001
+                        dblBuyAmount = CDbl(strBuyAmount) + mdblSDNetAmount * 0.0001
                     End If
 
                     ' Derivative averages divide the amount by quantity alone. Every other market
@@ -189,11 +189,11 @@ Partial Public Class frmListNetPosition
                     ' an exception.
                     If pstrMarket = Constants.General.MKT_DERIVATIVE_VALUE Then
                         If lngAvgBQty > 0 Then
-                            BPL = lngAvgBPrice / lngAvgBQty
+                            BPL = dblBuyAmount / lngAvgBQty
                         End If
                     Else
                         If lngAvgBQty > 0 Then
-                            BPL = lngAvgBPrice / (lngAvgBQty * mlngLotSize)
+                            BPL = dblBuyAmount / (lngAvgBQty * mlngLotSize)
                         End If
                     End If
                 End If
@@ -202,16 +202,16 @@ Partial Public Class frmListNetPosition
                 If IsNumeric(lngAvgSQty) AndAlso lngAvgSQty > 0 Then
                     lngAvgSQty = lngAvgSQty
                     If IsNumeric(strSellAmount) AndAlso CDbl(strSellAmount) > 0 Then
-                        lngAvgSPrice = CDbl(strSellAmount)
+                        dblSellAmount = CDbl(strSellAmount)
                     End If
 
                     If pstrMarket = Constants.General.MKT_DERIVATIVE_VALUE Then
                         If lngAvgSQty > 0 Then
-                            SPL = lngAvgSPrice / lngAvgSQty
+                            SPL = dblSellAmount / lngAvgSQty
                         End If
                     Else
                         If lngAvgSQty > 0 Then
-                            SPL = lngAvgSPrice / (lngAvgSQty * mlngLotSize)
+                            SPL = dblSellAmount / (lngAvgSQty * mlngLotSize)
                         End If
                     End If
                 End If
@@ -220,16 +220,16 @@ Partial Public Class frmListNetPosition
 
                     lngAvgSQty += Math.Abs(mlngSDNetQty)
                     If IsNumeric(strSellAmount) AndAlso CDbl(strSellAmount) >= 0 Then
-                        lngAvgSPrice = CDbl(strSellAmount) + Math.Abs(mdblSDNetAmount * 0.0001)
+                        dblSellAmount = CDbl(strSellAmount) + Math.Abs(mdblSDNetAmount * 0.0001)
                     End If
 
                     If pstrMarket = Constants.General.MKT_DERIVATIVE_VALUE Then
                         If lngAvgSQty > 0 Then
-                            SPL = lngAvgSPrice / lngAvgSQty
+                            SPL = dblSellAmount / lngAvgSQty
                         End If
                     Else
                         If lngAvgSQty > 0 Then
-                            SPL = lngAvgSPrice / (lngAvgSQty * mlngLotSize)
+                            SPL = dblSellAmount / (lngAvgSQty * mlngLotSize)
                         End If
                     End If
                 End If
@@ -238,16 +238,16 @@ Partial Public Class frmListNetPosition
                 If IsNumeric(lngAvgBQty) AndAlso lngAvgBQty > 0 Then
                     lngAvgBQty = lngAvgBQty
                     If IsNumeric(strBuyAmount) AndAlso CDbl(strBuyAmount) > 0 Then
-                        lngAvgBPrice = CDbl(strBuyAmount)
+                        dblBuyAmount = CDbl(strBuyAmount)
                     End If
 
                     If pstrMarket = Constants.General.MKT_DERIVATIVE_VALUE Then
                         If lngAvgBQty > 0 Then
-                            BPL = lngAvgBPrice / lngAvgBQty
+                            BPL = dblBuyAmount / lngAvgBQty
                         End If
                     Else
                         If lngAvgBQty > 0 Then
-                            BPL = lngAvgBPrice / (lngAvgBQty * mlngLotSize)
+                            BPL = dblBuyAmount / (lngAvgBQty * mlngLotSize)
                         End If
                     End If
                 End If

@@ -683,8 +683,8 @@ Partial Public Class frmListBankTransactions
                             ' be converted throws into the Catch below, leaving the total and
                             ' status bar unchanged. Example: a total of 1000.50 plus a row value
                             ' of 250.25 shows 1250.75.
-                            Dim lintCurrentValue As Double = CType(Me.lvTrades.GetItemAt(llngItemNo, lintLvlColumnIndex), Double)
-                            mdecTradesTotalValue = CDec(mdecTradesTotalValue + lintCurrentValue)
+                            Dim ldblCurrentValue As Double = CType(Me.lvTrades.GetItemAt(llngItemNo, lintLvlColumnIndex), Double)
+                            mdecTradesTotalValue = CDec(mdecTradesTotalValue + ldblCurrentValue)
                             sbarCount.Text = a.fn.퀝큔() & CStr(Me.lvTrades.GetItemCount)
                             sbarValue.Text = a.fn.퀝퀳() & CStr(mdecTradesTotalValue)
                         Catch ex As Exception

@@ -85,7 +85,7 @@ Partial Public Class frmListNetPosition_TradeWise
         Dim strDayposBuy As String = ""
         Dim strDayposSell As String = ""
         Dim stTrd_UNITS As String = ""
-        Dim intExchId As String = ""
+        Dim strMTM As String = ""
         Dim intDecimalPrecision As Integer
         Dim strTemp As String = ""
         Dim intCnt As Integer
@@ -278,20 +278,20 @@ Partial Public Class frmListNetPosition_TradeWise
                 ' market it lowers intDecimalPrecision to 2 for the rest of the row, so a price
                 ' block moved below it would be shown at 2 places.
                 If mintMTMPos <> -999 Then
-                    intExchId = .GetValueOfObjectAt(objList, mintMTMPos).Trim
+                    strMTM = .GetValueOfObjectAt(objList, mintMTMPos).Trim
                     ' MTM is rounded by FormatNumber and never truncated, even when
                     ' TruncateDecimalAppSetting is on. Currency-market rows keep 4 places here.
                     If intCnt <> MKT_CURRENCY_VALUE Then
                         intDecimalPrecision = 2
                     End If
-                    If IsNumeric(intExchId) = True Then
+                    If IsNumeric(strMTM) = True Then
                         Dim strMtmVal As String = FNULL
                         If COMMON_CONSTANTS.ThousandSeparator = True Then
 
 
-                            strMtmVal = FormatNumber(CDouble(intExchId), intDecimalPrecision, TriState.True, TriState.UseDefault, TriState.True)
+                            strMtmVal = FormatNumber(CDouble(strMTM), intDecimalPrecision, TriState.True, TriState.UseDefault, TriState.True)
                         Else
-                            strMtmVal = FormatNumber(CDouble(intExchId), intDecimalPrecision, TriState.True, TriState.UseDefault, TriState.False)
+                            strMtmVal = FormatNumber(CDouble(strMTM), intDecimalPrecision, TriState.True, TriState.UseDefault, TriState.False)
                         End If
 
                         Me.vobjNetPositionList.SetModifiedValueToRecord(strMtmVal, intLoop, mintMTMPos, False, True)

@@ -256,9 +256,9 @@ Partial Public Class frmListNetPosition_TradeWise
                 Dim pstrValueToSend As String
                 Dim pstrResponse As String
                 Dim arrKeys() As String
-                Dim pintTokenType As String
+                Dim pstrTokenType As String
                 Dim pstrToken As String
-                Dim pintExchangeId As String
+                Dim pstrExchangeId As String
                 '
                 For indexOfTokenArray As Integer = 0 To padcollTokenColl.Count - 1
                     '
@@ -270,10 +270,10 @@ Partial Public Class frmListNetPosition_TradeWise
                         ' A key with fewer than three parts throws. The Catch then skips the
                         ' remaining tokens and leaves both collections in place.
                         pstrToken = arrKeys(0)
-                        pintExchangeId = arrKeys(1)
-                        pintTokenType = arrKeys(2)
+                        pstrExchangeId = arrKeys(1)
+                        pstrTokenType = arrKeys(2)
                         '
-                        pstrValueToSend = pintTokenType & BP_INSTR_DELIMITER1_NC & pstrToken & BP_INSTR_DELIMITER1_NC & GetExchangeString(pintExchangeId)
+                        pstrValueToSend = pstrTokenType & BP_INSTR_DELIMITER1_NC & pstrToken & BP_INSTR_DELIMITER1_NC & GetExchangeString(pstrExchangeId)
                         pstrResponse = MainForm.SIP1Send(MainForm.eRequestCodes.FUTURECOMPPRICE, False, pstrValueToSend)
                         '
                         If Not String.IsNullOrWhiteSpace(pstrResponse) Then

@@ -138,7 +138,7 @@ Partial Public Class frmListNetPosition
                                 paramIndex += 1
                             End If
                             ' Quantity and segment columns are sent only in net-position mode.
-                            If CType(cmbBXENCFSELECTLISTPOS.Text, String) = NCFCommonConstants.NETPOSITION Then
+                            If cmbBXENCFSELECTLISTPOS.Text = NCFCommonConstants.NETPOSITION Then
                                 If .Columns(BUFFER).Text.ToUpper() = NCFCommonConstants.NET_QTY.ToUpper Then
                                     PARAM(itr + paramIndex) = SearchConstants.PARAMQTY & itr
                                     PARAMVALUE(itr + paramIndex) = item.SubItems(BUFFER).Text
@@ -172,10 +172,10 @@ Partial Public Class frmListNetPosition
             PARAM(itr + paramIndex + 2) = SearchConstants.QUERYTYPE
 
             ' In any other list mode, the query type value stays Nothing.
-            If CType(cmbBXENCFSELECTLISTPOS.Text, String) = NCFCommonConstants.CLOSERANK Then
+            If cmbBXENCFSELECTLISTPOS.Text = NCFCommonConstants.CLOSERANK Then
                 PARAMVALUE(itr + paramIndex + 2) = MessageCodes.NCF_SCRIP_SUBSCRIPTION_REQUEST
 
-            ElseIf CType(cmbBXENCFSELECTLISTPOS.Text, String) = NCFCommonConstants.NETPOSITION Then
+            ElseIf cmbBXENCFSELECTLISTPOS.Text = NCFCommonConstants.NETPOSITION Then
                 PARAMVALUE(itr + paramIndex + 2) = MessageCodes.QUERY_NP_SCRIP_REQ
             End If
             If SharedFunctions.IsMultiLogin Then

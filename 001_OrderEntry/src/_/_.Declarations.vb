@@ -43,7 +43,7 @@ Partial Module 퀭
     Private 퀿큑 As String
     Private 퀿퀩 As String
 
-    Public Sub 퀘(Optional ByVal bIsFromCollection As Boolean = False)
+    Public Sub FocusCurrentTabForm(Optional ByVal bIsFromCollection As Boolean = False)
         Dim bFound As Boolean = False
         If gobjRecentForms IsNot Nothing Then
             Dim eIterator As New List(Of cmpForm)
@@ -55,7 +55,7 @@ Partial Module 퀭
                 If item.Name = gstrCurrentTabFormName Then
                     If item IsNot My.Forms.m_frmGrabAnalysis Then
                         If item IsNot Nothing AndAlso item.ToString() <> a.fn.큃큂() AndAlso item.Visible AndAlso item.Handle <> IntPtr.Zero Then
-                            퀫(item.Handle)
+                            FocusWindow(item.Handle)
                             bFound = True
                             gstrCurrentTabFormName = item.Name
                             Return
@@ -76,7 +76,7 @@ Partial Module 퀭
                                 If gobjRecentForms.Count > 0 Then
                                     If gobjMDIWindow.OwnedForms(i).Name <> a.fn.퀽큃() AndAlso gobjMDIWindow.OwnedForms(i).Name <> a.fn.큃큂() AndAlso gobjMDIWindow.OwnedForms(i).Name <> a.fn.퀽퀵() Then
                                         If gobjRecentForms.Contains(CType(gobjMDIWindow.OwnedForms(i), cmpForm)) Then
-                                            퀫(gobjMDIWindow.OwnedForms(i).Handle)
+                                            FocusWindow(gobjMDIWindow.OwnedForms(i).Handle)
                                             bFound = True
                                             Return
                                         End If
@@ -89,7 +89,7 @@ Partial Module 퀭
                                     End If
                                     If gobjFloatingOrderForm IsNot Nothing Then
                                         If gobjFloatingOrderForm.Visible AndAlso gobjFloatingOrderForm.Handle <> IntPtr.Zero Then
-                                            퀫(gobjFloatingOrderForm.Handle)
+                                            FocusWindow(gobjFloatingOrderForm.Handle)
                                             Exit Sub
                                         End If
                                     End If
@@ -104,7 +104,7 @@ Partial Module 퀭
             ' nothing at all.
             If gobjMDIWindow.ActiveMdiChild IsNot Nothing AndAlso gobjMDIWindow.ActiveMdiChild.Visible AndAlso gobjMDIWindow.ActiveMdiChild.Handle <> IntPtr.Zero Then
                 Logger.WriteLog(a.fn.퀽퀏() & gobjMDIWindow.ActiveMdiChild.Name)
-                퀫(gobjMDIWindow.ActiveMdiChild.Handle)
+                FocusWindow(gobjMDIWindow.ActiveMdiChild.Handle)
                 '' Focusing Datagrid of mwForm
                 If gobjMDIWindow.ActiveMdiChild.Name = a.fn.큸퀝() Then
                     ' The grid is focused after the window itself. The cast relies on that name
@@ -113,7 +113,7 @@ Partial Module 퀭
                 End If
             Else
                 Logger.WriteLog(a.fn.퀽퀐() & gobjMDIWindow.Name)
-                퀫(gobjMDIWindow.Handle)
+                FocusWindow(gobjMDIWindow.Handle)
             End If
         End If
     End Sub
@@ -141,7 +141,7 @@ Partial Module 퀭
                                     If CType(gobjTabFormsByName(Formname), cmpForm).Visible Then
                                         gstrCurrentTabFormName = CType(gobjTabFormsByName(Formname), cmpForm).Name
                                         If gobjTabFormsByName(Formname) IsNot Nothing AndAlso CType(gobjTabFormsByName(Formname), cmpForm).Visible AndAlso CType(gobjTabFormsByName(Formname), cmpForm).Handle <> IntPtr.Zero Then
-                                            퀫(CType(gobjTabFormsByName(Formname), cmpForm).Handle)
+                                            FocusWindow(CType(gobjTabFormsByName(Formname), cmpForm).Handle)
                                             bHidden = False
                                         End If
                                     Else
@@ -152,9 +152,9 @@ Partial Module 퀭
                             If gobjTabFormsByName.Count = 1 Then
                                 gstrCurrentTabFormName = a.fn.퀈()
                                 If gobjMDIWindow.ActiveMdiChild IsNot Nothing AndAlso gobjMDIWindow.ActiveMdiChild.Visible AndAlso gobjMDIWindow.ActiveMdiChild.Handle <> IntPtr.Zero Then
-                                    퀫(gobjMDIWindow.ActiveMdiChild.Handle)
+                                    FocusWindow(gobjMDIWindow.ActiveMdiChild.Handle)
                                 Else
-                                    퀫(gobjMDIWindow.Handle)
+                                    FocusWindow(gobjMDIWindow.Handle)
                                 End If
                             End If
                             If Not bHidden AndAlso iTabIndex <= gintLastTabIndex Then
@@ -180,12 +180,12 @@ Partial Module 퀭
                             If CType(gobjTabFormsByName(Formname), cmpForm).Tag = iTabIndex AndAlso (Formname <> gstrCurrentTabFormName OrElse bNextExpectedForm = False) Then
                                 'Show the form .
                                 If CType(gobjTabFormsByName(Formname), cmpForm).Handle <> IntPtr.Zero Then
-                                    퀫(CType(gobjTabFormsByName(Formname), cmpForm).Handle)
+                                    FocusWindow(CType(gobjTabFormsByName(Formname), cmpForm).Handle)
                                     gstrCurrentTabFormName = Formname
                                     bActivated = True
                                     bFound = True
                                 Else
-                                    퀫(gobjMDIWindow.Handle)
+                                    FocusWindow(gobjMDIWindow.Handle)
                                 End If
                                 Exit For
                             End If
@@ -194,44 +194,44 @@ Partial Module 퀭
                             Dim sNextForm As String = a.fn.퀈()
                             If iTabIndex > gintLastTabIndex Then
                                 iTabIndex = 1
-                                sNextForm = 퀫(iTabIndex)
+                                sNextForm = GetVisibleTabFormName(iTabIndex)
                                 If sNextForm <> a.fn.퀈() Then
                                     gstrCurrentTabFormName = sNextForm
                                 End If
 
                                 If gobjTabFormsByName(gstrCurrentTabFormName) IsNot Nothing Then
-                                    퀫(CType(gobjTabFormsByName(gstrCurrentTabFormName), cmpForm).Handle)
+                                    FocusWindow(CType(gobjTabFormsByName(gstrCurrentTabFormName), cmpForm).Handle)
                                 Else
                                     If gobjMDIWindow.ActiveMdiChild IsNot Nothing AndAlso gobjMDIWindow.ActiveMdiChild.Visible AndAlso gobjMDIWindow.ActiveMdiChild.Handle <> IntPtr.Zero Then
-                                        퀫(gobjMDIWindow.ActiveMdiChild.Handle)
+                                        FocusWindow(gobjMDIWindow.ActiveMdiChild.Handle)
                                     Else
-                                        퀫(gobjMDIWindow.Handle)
+                                        FocusWindow(gobjMDIWindow.Handle)
                                     End If
                                 End If
                                 Exit For
                             End If
 
-                            sNextForm = 퀫(iTabIndex)
+                            sNextForm = GetVisibleTabFormName(iTabIndex)
                             If sNextForm <> a.fn.퀈() Then
                                 gstrCurrentTabFormName = sNextForm
                             Else
                                 iTabIndex = 1
-                                sNextForm = 퀫(iTabIndex)
+                                sNextForm = GetVisibleTabFormName(iTabIndex)
 
                                 If sNextForm <> a.fn.퀈() Then
-                                    퀫(CType(gobjTabFormsByName(sNextForm), cmpForm).Handle)
+                                    FocusWindow(CType(gobjTabFormsByName(sNextForm), cmpForm).Handle)
                                     gstrCurrentTabFormName = sNextForm
                                     Exit For
                                 End If
                             End If
 
                             If gobjTabFormsByName(gstrCurrentTabFormName) IsNot Nothing Then
-                                퀫(CType(gobjTabFormsByName(gstrCurrentTabFormName), cmpForm).Handle)
+                                FocusWindow(CType(gobjTabFormsByName(gstrCurrentTabFormName), cmpForm).Handle)
                             Else
                                 If gobjMDIWindow.ActiveMdiChild IsNot Nothing AndAlso gobjMDIWindow.ActiveMdiChild.Visible AndAlso gobjMDIWindow.ActiveMdiChild.Handle <> IntPtr.Zero Then
-                                    퀫(gobjMDIWindow.ActiveMdiChild.Handle)
+                                    FocusWindow(gobjMDIWindow.ActiveMdiChild.Handle)
                                 Else
-                                    퀫(gobjMDIWindow.Handle)
+                                    FocusWindow(gobjMDIWindow.Handle)
                                 End If
                             End If
                             Exit For
@@ -255,7 +255,7 @@ Partial Module 퀭
                             End If
                         End If
                     Next
-                    If gobjMDIWindow.ActiveMdiChild IsNot Nothing Then 퀫(gobjMDIWindow.ActiveMdiChild.Handle)
+                    If gobjMDIWindow.ActiveMdiChild IsNot Nothing Then FocusWindow(gobjMDIWindow.ActiveMdiChild.Handle)
                 End If
                 If bFound Then
                     ' Only a plain call, not a request for the next form, reactivates the current
@@ -277,7 +277,7 @@ Partial Module 퀭
         Return False
 
     End Function
-    Public Function 퀫(ByVal eTabIndex As Integer) As String
+    Public Function GetVisibleTabFormName(ByVal eTabIndex As Integer) As String
         Dim sFormName As String = a.fn.퀈()
         Dim bTabFound As Boolean = False
         ' Hashtable enumeration order is not tab order. When the form at eTabIndex is hidden, the
@@ -334,7 +334,7 @@ Partial Module 퀭
     ''' Checks owned forms, then MDI children, then the main form. Reading Handle creates the window
     ''' handle if it does not exist yet.
     ''' </summary>
-    Public Function 퀘(ByVal eHandle As IntPtr) As String
+    Public Function GetFormNameByHandle(ByVal eHandle As IntPtr) As String
         If gobjMDIWindow IsNot Nothing Then
             For Each frmOwned As Form In gobjMDIWindow.OwnedForms
                 If frmOwned.Handle = eHandle Then

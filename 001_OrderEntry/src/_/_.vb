@@ -634,7 +634,7 @@ Partial Friend Module 퀭
     ''' A zero handle sends focus to the visible active MDI child, or to the main form when there is
     ''' none. Always returns IntPtr.Zero.
     ''' </summary>
-    Public Function 퀫(ByVal hWnd As IntPtr) As IntPtr
+    Public Function FocusWindow(ByVal hWnd As IntPtr) As IntPtr
         If hWnd <> IntPtr.Zero Then
             큕(hWnd)
         Else
@@ -656,9 +656,9 @@ Partial Friend Module 퀭
         Try
             If gobjMDIWindow IsNot Nothing Then
                 If gobjMDIWindow.ActiveMdiChild IsNot Nothing AndAlso gobjMDIWindow.ActiveMdiChild.Visible AndAlso gobjMDIWindow.ActiveMdiChild.Handle <> IntPtr.Zero Then
-                    퀫(gobjMDIWindow.ActiveMdiChild.Handle)
+                    FocusWindow(gobjMDIWindow.ActiveMdiChild.Handle)
                 Else
-                    퀫(gobjMDIWindow.Handle)
+                    FocusWindow(gobjMDIWindow.Handle)
                 End If
             End If
         Catch ex As Exception

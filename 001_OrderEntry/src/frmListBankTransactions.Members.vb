@@ -192,7 +192,7 @@ Partial Public Class frmListBankTransactions
                 SendRequest(pstrServlet, pstrNames, pstrValues, pblnSecure, pobjDelegate, pblnIsOrderBook, pstrOrderNumber)
             End Sub
             Public Shared Sub ShowErrorMessage(ByVal pobjForm As Form, ByVal pstrMessage As String, ByVal pstrCaption As String, ByVal pstrTitle As String, ByVal pobjIcon As MessageBoxIcon)
-                Global.큕.퀭.큕(pobjForm, pstrMessage, pstrCaption, pstrTitle, pobjIcon)
+                Global.큕.퀭.ShowMessageAndRefocus(pobjForm, pstrMessage, pstrCaption, pstrTitle, pobjIcon)
             End Sub
         End Class
     End Class

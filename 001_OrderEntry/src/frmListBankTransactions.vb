@@ -346,7 +346,7 @@ Partial Public Class frmListBankTransactions
                             ' is sent only if 큕 returns False for it.
                             If Global.큕.퀭.gblnUseRequestCache Then
                                 Dim lobjOCI As Global.큕.퀭.ep = BuildCacheInfo()
-                                If Not Global.큕.퀭.큕(lobjOCI) Then
+                                If Not Global.큕.퀭.SendPacket(lobjOCI) Then
                                     SendRequest(Constants.BankTrans.URL_LIST_BANK_TRANSACTIONS, marrstrSearchParamNames, marrstrSearchParamValues, False, a.fn.퀈(), pstrOrdNum)
                                 End If
                             Else   'Else part added for Integration Option in Windows 

@@ -414,7 +414,7 @@ Partial Module 퀭
 
     End Sub
 
-    Public Function 큕(ByVal Token As Integer, ByVal formName As String) As Boolean
+    Public Function OpenMultiLegMW(ByVal Token As Integer, ByVal formName As String) As Boolean
 
         Try
             Dim multilegForm As New frmMultiLegMW
@@ -436,22 +436,22 @@ Partial Module 퀭
        
     End Function
 
-    Public Function 큕(ByVal eMain As Form, ByVal ePrompt As String, ByVal eCaption As String, ByVal eIcon As MessageBoxIcon) As DialogResult
-        Return 큕(eMain, ePrompt, eCaption, a.fn.퀈(), MessageBoxButtons.OK, eIcon)
+    Public Function ShowMessageAndRefocus(ByVal eMain As Form, ByVal ePrompt As String, ByVal eCaption As String, ByVal eIcon As MessageBoxIcon) As DialogResult
+        Return ShowMessageAndRefocus(eMain, ePrompt, eCaption, a.fn.퀈(), MessageBoxButtons.OK, eIcon)
 
     End Function
-    Public Function 큕(ByVal eMain As Form, ByVal ePrompt As String, ByVal eCaption As String, ByVal eTitle As String, ByVal eIcon As MessageBoxIcon) As DialogResult
-        Return 큕(eMain, ePrompt, eCaption, a.fn.퀈(), MessageBoxButtons.OK, eIcon)
+    Public Function ShowMessageAndRefocus(ByVal eMain As Form, ByVal ePrompt As String, ByVal eCaption As String, ByVal eTitle As String, ByVal eIcon As MessageBoxIcon) As DialogResult
+        Return ShowMessageAndRefocus(eMain, ePrompt, eCaption, a.fn.퀈(), MessageBoxButtons.OK, eIcon)
 
     End Function
-    Public Function 큕(ByVal eMain As Form, ByVal ePrompt As String, ByVal eCaption As String, ByVal eButton As MessageBoxButtons, ByVal eIcon As MessageBoxIcon) As DialogResult
-        Return 큕(eMain, ePrompt, eCaption, a.fn.퀈(), eButton, eIcon)
+    Public Function ShowMessageAndRefocus(ByVal eMain As Form, ByVal ePrompt As String, ByVal eCaption As String, ByVal eButton As MessageBoxButtons, ByVal eIcon As MessageBoxIcon) As DialogResult
+        Return ShowMessageAndRefocus(eMain, ePrompt, eCaption, a.fn.퀈(), eButton, eIcon)
     End Function
     ''' <summary>
     ''' The box is owned by gobjMDIWindow when it exists, not by eMain. Focus then goes back to eMain, which
     ''' must not be Nothing.
     ''' </summary>
-    Public Function 큕(ByVal eMain As Form, ByVal ePrompt As String, ByVal eCaption As String, ByVal eTitle As String, ByVal eButton As MessageBoxButtons, ByVal eIcon As MessageBoxIcon) As DialogResult
+    Public Function ShowMessageAndRefocus(ByVal eMain As Form, ByVal ePrompt As String, ByVal eCaption As String, ByVal eTitle As String, ByVal eButton As MessageBoxButtons, ByVal eIcon As MessageBoxIcon) As DialogResult
         Dim eResult As DialogResult
         If gobjMDIWindow IsNot Nothing Then
             eResult = System.Windows.Forms.MessageBox.Show(gobjMDIWindow, ePrompt, eCaption, eButton, eIcon)
@@ -507,7 +507,7 @@ Partial Module 퀭
         eLogProcessor.StartLogger(False)
     End Sub
 
-    Public Function 큕(ByRef ePacket As 퀭.ep) As Boolean
+    Public Function SendPacket(ByRef ePacket As 퀭.ep) As Boolean
         Try
             Dim sbPacket As New System.Text.StringBuilder
             sbPacket.Append(퀿큑)
@@ -563,7 +563,7 @@ Partial Module 퀭
     ''' <summary>
     ''' eTickData is ByRef, so the caller sees the rewritten request.
     ''' </summary>
-    Public Sub 퀫(ByRef eTickData As String)
+    Public Sub SendTickRequest(ByRef eTickData As String)
         If Not String.IsNullOrWhiteSpace(eTickData) Then
             Try
 

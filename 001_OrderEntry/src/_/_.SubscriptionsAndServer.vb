@@ -282,7 +282,7 @@ Namespace 큕
                 e = 큞(e)
                 message = 큕(eo.큋큶, True, e)
             End If
-            퀫(message)
+            SendTickRequest(message)
         End Sub
         ''' <summary>
         ''' Same as 쿼 but passes False to 큕.
@@ -295,7 +295,7 @@ Namespace 큕
                 e = 큞(e)
                 message = 큕(eo.큋큶, False, e)
             End If
-            퀫(message)
+            SendTickRequest(message)
         End Sub
 
 #End Region

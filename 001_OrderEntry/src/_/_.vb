@@ -63,7 +63,7 @@ Partial Friend Module 퀭
         Return strHistFirm
     End Function
 
-    Public Function 큕(ByVal selector As ContractSelector.ContractSelectorNew, ByVal exchangeId As Integer, ByVal marketId As Integer) As Boolean
+    Public Function IsValidSelectedContract(ByVal selector As ContractSelector.ContractSelectorNew, ByVal exchangeId As Integer, ByVal marketId As Integer) As Boolean
         Dim strikePrice As String
         Dim symbol As String = selector.Symbol
         strikePrice = Utilities.UtilitiesHelper.UtilityScript.GetActualStrikePrice(selector.DisplayStrikePrice, selector.MarketId)
@@ -73,7 +73,7 @@ Partial Friend Module 퀭
     ''' Unlike the overload above, the passed marketId replaces selector.MarketId for the strike,
     ''' the expiry and the validation. The exchange still comes from the selector.
     ''' </summary>
-    Public Function 퀫(selector As ContractSelector.ContractSelectorNew, exchangeId As Integer, marketId As Integer) As Boolean
+    Public Function IsValidSelectedContractInMarket(selector As ContractSelector.ContractSelectorNew, exchangeId As Integer, marketId As Integer) As Boolean
         Dim strikePrice As String
         Dim symbol As String = selector.Symbol
         strikePrice = Utilities.UtilitiesHelper.UtilityScript.GetActualStrikePrice(selector.DisplayStrikePrice, marketId)
@@ -85,28 +85,28 @@ Partial Friend Module 퀭
     ''' To validate the details entered in the ContractSelector Control
     ''' </summary>
     ''' <param name="selector"></param>
-    Public Function 큕(ByVal selector As ContractSelector.SLBContractSelector, ByVal exchangeId As Integer, ByVal marketId As Integer) As Boolean
+    Public Function IsValidSelectedContract(ByVal selector As ContractSelector.SLBContractSelector, ByVal exchangeId As Integer, ByVal marketId As Integer) As Boolean
         Dim strikePrice As String
         Dim symbol As String = selector.Symbol
         strikePrice = Utilities.UtilitiesHelper.UtilityScript.GetActualStrikePrice(selector.DisplayStrikePrice, selector.MarketId)
         Return gobjSessionScript.ValidateScript(selector.ExchangeId, selector.MarketId, selector.InstrumentName, gobjSessionScript.GetLongExpiryDateForScript(selector.ExchangeId, selector.ExpiryDate, selector.MarketId), strikePrice, selector.OptionType, symbol)
     End Function
-    Public Function 큕(ByVal selector As ContractSelector.ContractSelector, ByVal exchangeId As Integer, ByVal marketId As Integer) As Boolean
+    Public Function IsValidSelectedContract(ByVal selector As ContractSelector.ContractSelector, ByVal exchangeId As Integer, ByVal marketId As Integer) As Boolean
         Dim strikePrice As String = Utilities.UtilitiesHelper.UtilityScript.GetActualStrikePrice(selector.DisplayStrikePrice, selector.MarketId)
         Return gobjSessionScript.ValidateScript(selector.ExchangeId, selector.MarketId, selector.InstrumentName, gobjSessionScript.GetLongExpiryDateForScript(selector.ExchangeId, selector.ExpiryDate, selector.MarketId), strikePrice, selector.OptionType, selector.Symbol)
     End Function
-    Public Function 큕(selector As ContractSelector.REPOContractSelector, exchangeId As Integer, marketId As Integer) As Boolean
+    Public Function IsValidSelectedContract(selector As ContractSelector.REPOContractSelector, exchangeId As Integer, marketId As Integer) As Boolean
         Return gobjSessionScript.ValidateRepoScript(selector.ExchangeId, selector.MarketId, selector.SecurityType, selector.Symbol, selector.SettlementType, selector.RepoType, selector.RepoTenure, selector.GetIntMaturityDate)
     End Function
     ''' <summary>
     ''' exchangeId is used only to resolve the long expiry date. The lookup itself uses
     ''' selector.ExchangeId.
     ''' </summary>
-    Public Function 큕(ByVal selector As ContractSelector.SLBContractSelector, ByVal exchangeId As Integer) As Utilities.ContractBase
+    Public Function GetSelectedContract(ByVal selector As ContractSelector.SLBContractSelector, ByVal exchangeId As Integer) As Utilities.ContractBase
         Dim strikePrice As String = Utilities.UtilitiesHelper.UtilityScript.GetActualStrikePrice(selector.DisplayStrikePrice, selector.MarketId)
         Return gobjSessionScript.GetScript(selector.ExchangeId, selector.MarketId, selector.Symbol, selector.InstrumentName, gobjSessionScript.GetLongExpiryDateForScript(exchangeId, selector.ExpiryDate, selector.MarketId), strikePrice, selector.OptionType)
     End Function
-    Public Function 큕(ByVal selector As ContractSelector.ContractSelectorNew, ByVal exchangeId As Integer) As Utilities.ContractBase
+    Public Function GetSelectedContract(ByVal selector As ContractSelector.ContractSelectorNew, ByVal exchangeId As Integer) As Utilities.ContractBase
         Dim strikePrice As String
         strikePrice = Utilities.UtilitiesHelper.UtilityScript.GetActualStrikePrice(selector.DisplayStrikePrice, selector.MarketId)
         Return gobjSessionScript.GetScript(selector.ExchangeId, selector.MarketId, selector.Symbol, selector.InstrumentName, gobjSessionScript.GetLongExpiryDateForScript(exchangeId, selector.ExpiryDate, selector.MarketId), strikePrice, selector.OptionType)
@@ -114,17 +114,17 @@ Partial Friend Module 퀭
     ''' <summary>
     ''' The passed marketId overrides selector.MarketId throughout the lookup.
     ''' </summary>
-    Public Function 퀘(selector As ContractSelector.ContractSelectorNew, exchangeId As Integer, marketId As Integer) As Utilities.ContractBase
+    Public Function GetSelectedContractInMarket(selector As ContractSelector.ContractSelectorNew, exchangeId As Integer, marketId As Integer) As Utilities.ContractBase
         Dim strikePrice As String
         strikePrice = Utilities.UtilitiesHelper.UtilityScript.GetActualStrikePrice(selector.DisplayStrikePrice, marketId)
         Return gobjSessionScript.GetScript(selector.ExchangeId, marketId, selector.Symbol, selector.InstrumentName, gobjSessionScript.GetLongExpiryDateForScript(exchangeId, selector.ExpiryDate, marketId), strikePrice, selector.OptionType)
     End Function
-    Public Function 큕(ByVal selector As ContractSelector.ContractSelector, ByVal exchangeId As Integer) As Utilities.ContractBase
+    Public Function GetSelectedContract(ByVal selector As ContractSelector.ContractSelector, ByVal exchangeId As Integer) As Utilities.ContractBase
         Dim strikePrice As String
         strikePrice = Utilities.UtilitiesHelper.UtilityScript.GetActualStrikePrice(selector.DisplayStrikePrice, selector.MarketId)
         Return gobjSessionScript.GetScript(selector.ExchangeId, selector.MarketId, selector.Symbol, selector.InstrumentName, gobjSessionScript.GetLongExpiryDateForScript(exchangeId, selector.ExpiryDate, selector.MarketId), strikePrice, selector.OptionType)
     End Function
-    Public Function 큕(ByVal selector As ContractSelector.REPOContractSelector, ByVal exchangeId As Integer) As Utilities.ContractBase
+    Public Function GetSelectedContract(ByVal selector As ContractSelector.REPOContractSelector, ByVal exchangeId As Integer) As Utilities.ContractBase
         Return gobjSessionScript.GetRepoScript(selector.ExchangeId, selector.MarketId, selector.SecurityType, selector.Symbol, selector.SettlementType, selector.RepoType, selector.RepoTenure, selector.GetIntMaturityDate)
     End Function
 
@@ -132,7 +132,7 @@ Partial Friend Module 퀭
     ''' The equity market looks up by symbol and series. Other markets look up by instrument,
     ''' expiry, strike and option type. The SQL helper is used when either 퀎퀍 or 퀎퀌 is set.
     ''' </summary>
-    Public Function 큕(ByVal exchangeId As Integer, ByVal marketId As Integer, ByVal symbol As String, ByVal series As String, ByVal instrumentName As String, ByVal expiryDate As String, ByVal strikePrice As String, ByVal optionType As String) As Utilities.IScript
+    Public Function FindScript(ByVal exchangeId As Integer, ByVal marketId As Integer, ByVal symbol As String, ByVal series As String, ByVal instrumentName As String, ByVal expiryDate As String, ByVal strikePrice As String, ByVal optionType As String) As Utilities.IScript
         If marketId = MKT_EQUITY_VALUE Then
             If 퀎퀍 OrElse 퀎퀌 Then
                 Return gobjSessionScriptSql.GetScript(exchangeId, marketId, symbol, series)

@@ -34,7 +34,7 @@ Partial Friend Module 퀭
     ''' This function is used for setting all existing Expirydates to the Search Control
     ''' </summary>
     ''' <param name="ctlSearch"></param>
-    Public Sub 큕(ByVal ctlSearch As SearchControl.SearchControl)
+    Public Sub SetSearchExpiryDates(ByVal ctlSearch As SearchControl.SearchControl)
         ' Expiry dates are set only for a valid exchange. Errors are logged and the control keeps
         ' its old list.
         Try
@@ -48,7 +48,7 @@ Partial Friend Module 퀭
     ''' 퀚퀍 must be set before calling, because it is used as the lock. Queries on it are serialized.
     ''' On any error, the value assigned before the query is returned.
     ''' </summary>
-    Public Function 큨() As String
+    Public Function GetHistFirm() As String
         Dim strHistFirm = 퀈()
         SyncLock 퀚퀍
             Try
@@ -152,7 +152,7 @@ Partial Friend Module 퀭
     ''' Returns a string of seperated tokens. Used for Trailer token param
     ''' </summary>
     ''' <param name="tokens"></param>
-    Public Function 큕(ByVal tokens As Int64()) As String
+    Public Function JoinTokens(ByVal tokens As Int64()) As String
         Dim intIndex As Integer
         Dim sbTokens As New System.Text.StringBuilder
         sbTokens.Append(퀈())
@@ -176,7 +176,7 @@ Partial Friend Module 퀭
     ''' Returns a string of the seperated non empty values
     ''' </summary>
     ''' <param name="values"></param>
-    Public Function 큕(ByVal values As String()) As String
+    Public Function JoinValues(ByVal values As String()) As String
         Dim intIndex As Integer
         Dim sbValues As New System.Text.StringBuilder
         sbValues.Append(퀈())
@@ -203,7 +203,7 @@ Partial Friend Module 퀭
     ''' </summary>
     ''' <param name="strFileMissingList"></param>
     ''' <returns></returns>
-    Public Function 큕(ByRef strFileMissingList As String) As Boolean
+    Public Function DoLocalDatabasesExist(ByRef strFileMissingList As String) As Boolean
         strFileMissingList = 퀈()
         If System.IO.File.Exists(Windows.Forms.Application.StartupPath & 큁() & Constants.General.DATABASE_MASTERS & 큳큥()) = False Then
             strFileMissingList = strFileMissingList & 큪큉() & Constants.General.DATABASE_MASTERS & 큳큥()

@@ -239,7 +239,7 @@ Partial Friend Module 퀭
     ''' collections, then returns True. Later calls reconnect the masters, reopen the shared masters
     ''' connection, rebuild the collections and return the ConnectMasters result.
     ''' </summary>
-    Public Function 큜() As Boolean
+    Public Function ConnectScriptMasters() As Boolean
         If 쿾퀺 Then Return False
         Try
             If gobjSessionScript Is Nothing Then
@@ -247,13 +247,13 @@ Partial Friend Module 퀭
 
                 If Not gobjDataForStocks Is Nothing Then gobjDataForStocks.SecureServletList = gobjSessionScript.SecureServlets
 
-                퀰()
+                InitializeScriptCollections()
 
             Else
                 Dim mres As Boolean = gobjSessionScript.ConnectMasters()
 
                 If Utilities.UtilitiesHelper.UtilityScript.MastersConnection IsNot Nothing AndAlso Utilities.UtilitiesHelper.UtilityScript.MastersConnection.State <> ConnectionState.Open Then Utilities.UtilitiesHelper.UtilityScript.MastersConnection.Open()
-                퀰()
+                InitializeScriptCollections()
 
                 Return mres
             End If
@@ -268,7 +268,7 @@ Partial Friend Module 퀭
     ''' Every valid exchange and market pair is initialized, and a failure on one pair is swallowed
     ''' so the remaining pairs still load.
     ''' </summary>
-    Public Sub 퀰()
+    Public Sub InitializeScriptCollections()
         Try
             'Initialize the Collections Method
             gobjSessionScript.InitializeCollections()
@@ -309,7 +309,7 @@ Partial Friend Module 퀭
     ''' Fills the ZALVITRO and NSE equity symbol and company name lists and shares them with the order
     ''' entry and search screens.
     ''' </summary>
-    Private Sub 큊()
+    Private Sub FillEquitySymbolLists()
         Try
             gstrZalvitroEquitySymbols = gobjSessionScript.GetScriptSymbols(EX_ZALVITRO_VALUE, MKT_EQUITY_VALUE, 퀈, 퀈, False)
             gstrZalvitroEquityCompanyNames = gobjSessionScript.GetScriptCompanyName(EX_ZALVITRO_VALUE, MKT_EQUITY_VALUE, 퀈)
@@ -342,7 +342,7 @@ Partial Friend Module 퀭
     ''' Same pattern for the SQL script helper: the first call creates it and seeds the equity
     ''' symbol lists, and later calls only reconnect.
     ''' </summary>
-    Public Function 큰() As Boolean
+    Public Function ConnectScriptSqlMasters() As Boolean
         If 쿾퀺 Then Return False
         Try
             If gobjSessionScriptSql Is Nothing Then
@@ -459,7 +459,7 @@ Partial Friend Module 퀭
 
         Try
             ' The masters connection has to be ready before a command is created on it.
-            If Not 큜() Then Return False
+            If Not ConnectScriptMasters() Then Return False
 
             Dim strSql As String = 퀽큓()
 

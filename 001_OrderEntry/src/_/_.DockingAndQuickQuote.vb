@@ -16,7 +16,7 @@ Partial Module 퀭
         End Try
     End Sub
     ''' <summary>
-    ''' This matches ReadFitToColumnAllSettingsFromSql but reads through UserSettings with gobjUserSettingsSQLiteConn instead of UserSettingsSQL. 큖 closes,
+    ''' This matches ReadFitToColumnAllSettingsFromSql but reads through UserSettings with gobjUserSettingsSQLiteConn instead of UserSettingsSQL. ResetSessionState closes,
     ''' disposes and clears gobjUserSettingsSQLiteConn.
     ''' </summary>
     Public Sub ReadFitToColumnAllSettingsFromSQLite()
@@ -41,7 +41,7 @@ Partial Module 퀭
         Return 퀎퀌
     End Function
 
-    Public Sub 큖()
+    Public Sub ResetSessionState()
         ' Any exception stops the remaining resets at that point. The error is logged and the
         ' later fields keep their old values.
         Try
@@ -258,7 +258,7 @@ Partial Module 퀭
         End Try
     End Sub
 
-    Public Function 큕(ByVal keyData As Windows.Input.KeyEventArgs) As Windows.Forms.KeyEventArgs
+    Public Function ToFormsKeyEventArgs(ByVal keyData As Windows.Input.KeyEventArgs) As Windows.Forms.KeyEventArgs
 
         Dim key As Windows.Input.Key = keyData.Key
         Dim modifiers As Windows.Input.ModifierKeys = keyData.KeyboardDevice.Modifiers
@@ -267,7 +267,7 @@ Partial Module 퀭
         ' values of Forms.Keys, so the cast maps one to the other. The modifier flags sit in the
         ' high bits and are ORed in below.
         Dim formsKey As Windows.Forms.Keys = CType(Windows.Input.KeyInterop.VirtualKeyFromKey(key), Windows.Forms.Keys)
-        Dim formsModifiers As Windows.Forms.Keys = 큕(modifiers)
+        Dim formsModifiers As Windows.Forms.Keys = ToFormsModifiers(modifiers)
 
         Dim formsKeyEventArgs As New Windows.Forms.KeyEventArgs(formsKey Or formsModifiers)
         Return formsKeyEventArgs
@@ -277,7 +277,7 @@ Partial Module 퀭
     ''' Each WPF modifier flag is tested on its own, so any combination maps across, and None gives
     ''' Keys.None.
     ''' </summary>
-    Public Function 큕(ByVal wpfModifiers As Windows.Input.ModifierKeys) As Windows.Forms.Keys
+    Public Function ToFormsModifiers(ByVal wpfModifiers As Windows.Input.ModifierKeys) As Windows.Forms.Keys
 
         Dim formsModifiers As Windows.Forms.Keys = Windows.Forms.Keys.None
         If (wpfModifiers And Windows.Input.ModifierKeys.Alt) = Windows.Input.ModifierKeys.Alt Then

@@ -316,7 +316,7 @@ Partial Friend Module 퀭
             gstrNseEquitySymbols = gobjSessionScript.GetScriptSymbols(EX_NSE_VALUE, MKT_EQUITY_VALUE, 퀈, 퀈, False)
             gstrNseEquityCompanyNames = gobjSessionScript.GetScriptCompanyName(EX_NSE_VALUE, MKT_EQUITY_VALUE, 퀈)
 
-            '117796 - When running the BUY/SELL control , 
+            'When running the BUY/SELL control , 
             'all companies column does not contain any data instead of random entry its blank.
 
             'Intialize the control with the company symbols which can be found in EMS_SCRIPT NAME table

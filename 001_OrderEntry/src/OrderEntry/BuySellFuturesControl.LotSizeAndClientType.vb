@@ -42,66 +42,66 @@ Partial Public Class BuySellFuturesControl
             Dim intBoardLot As Integer = 1
 
             If (mobjDerivativesOrderEntry.Exchange = Constants.General.EX_MCX OrElse mobjDerivativesOrderEntry.Exchange = Constants.General.EX_NCDEX) Then
-                If (큱.Text <> Label_QUANTITY_TEXT) Then
-                    큱.Text = Label_QUANTITY_TEXT
+                If (QuantityCaptionTextBox.Text <> Label_QUANTITY_TEXT) Then
+                    QuantityCaptionTextBox.Text = Label_QUANTITY_TEXT
                 End If
                 ' NCDEX copies LotSizeTextBox unchanged but still takes the board lot for rounding.
                 If (mobjDerivativesOrderEntry.Exchange = Constants.General.EX_NCDEX) Then
-                    퀵.Text = LotSizeTextBox.Text
+                    QuantityFromLotsTextBox.Text = LotSizeTextBox.Text
                     ' Fix drops any fraction of the lot size, e.g. 2.5 becomes 2.
                     intBoardLot = CInt(Fix(mobjDerivativesOrderEntry.ContractInfo.BoardLotQuantity))
                 Else
                     If (Not String.IsNullOrEmpty(LotSizeTextBox.Text.Trim())) Then
-                        퀵.Text = CDbl(LotSizeTextBox.Text) * mobjDerivativesOrderEntry.ContractInfo.BoardLotQuantity
+                        QuantityFromLotsTextBox.Text = CDbl(LotSizeTextBox.Text) * mobjDerivativesOrderEntry.ContractInfo.BoardLotQuantity
                         intBoardLot = CInt(Fix(mobjDerivativesOrderEntry.ContractInfo.BoardLotQuantity))
                     End If
                 End If
             ElseIf (mobjDerivativesOrderEntry.Exchange = Constants.General.EX_ZALVITRO AndAlso mobjDerivativesOrderEntry.Market = Constants.General.MKT_COMMODITIES) Then
-                If (큱.Text <> Label_QUANTITY_TEXT) Then
-                    큱.Text = Label_QUANTITY_TEXT
+                If (QuantityCaptionTextBox.Text <> Label_QUANTITY_TEXT) Then
+                    QuantityCaptionTextBox.Text = Label_QUANTITY_TEXT
                 End If
                 If Not String.IsNullOrEmpty(LotSizeTextBox.Text.Trim()) Then
-                    퀵.Text = CDbl(LotSizeTextBox.Text) * mobjDerivativesOrderEntry.ContractInfo.BoardLotQuantity
+                    QuantityFromLotsTextBox.Text = CDbl(LotSizeTextBox.Text) * mobjDerivativesOrderEntry.ContractInfo.BoardLotQuantity
                     intBoardLot = CInt(Fix(mobjDerivativesOrderEntry.ContractInfo.BoardLotQuantity))
                 End If
             ElseIf (mobjDerivativesOrderEntry.Exchange = Constants.General.EX_NSE AndAlso mobjDerivativesOrderEntry.Market = Constants.General.MKT_COMMODITIES) Then
-                If (큱.Text <> Label_QUANTITY_TEXT) Then
-                    큱.Text = Label_QUANTITY_TEXT
+                If (QuantityCaptionTextBox.Text <> Label_QUANTITY_TEXT) Then
+                    QuantityCaptionTextBox.Text = Label_QUANTITY_TEXT
                 End If
                 ' Only this branch checks IsNumeric, and it multiplies by TradingLot rather than
                 ' BoardLotQuantity.
                 If (Not String.IsNullOrEmpty(LotSizeTextBox.Text.Trim())) And (IsNumeric(LotSizeTextBox.Text.Trim())) Then
-                    퀵.Text = CDbl(LotSizeTextBox.Text) * mobjDerivativesOrderEntry.ContractInfo.TradingLot
+                    QuantityFromLotsTextBox.Text = CDbl(LotSizeTextBox.Text) * mobjDerivativesOrderEntry.ContractInfo.TradingLot
                     intBoardLot = CInt(Fix(mobjDerivativesOrderEntry.ContractInfo.TradingLot))
                 End If
             ElseIf (mobjDerivativesOrderEntry.Exchange = Constants.General.EX_ZALVITRO AndAlso (mobjDerivativesOrderEntry.Market = Constants.General.MKT_DERIVATIVE)) Then
                 intBoardLot = CInt(Fix(mobjDerivativesOrderEntry.ContractInfo.BoardLotQuantity))
             Else
                 If mobjDerivativesOrderEntry.Market = Constants.General.MKT_CURRENCY Then
-                    If 큱.Text <> Label_QUANTITY_TEXT Then
-                        큱.Text = Label_QUANTITY_TEXT
+                    If QuantityCaptionTextBox.Text <> Label_QUANTITY_TEXT Then
+                        QuantityCaptionTextBox.Text = Label_QUANTITY_TEXT
                     End If
-                    퀵.Text = Constants.General.EMPTY_STRING
+                    QuantityFromLotsTextBox.Text = Constants.General.EMPTY_STRING
                 Else
-                    ' Other markets show a trade-value label and clear 퀵.
-                    If 큱.Text = Label_QUANTITY_TEXT Then
-                        큱.Text = Label_TRADE_VALUE_WITHOUT_BRACK
+                    ' Other markets show a trade-value label and clear QuantityFromLotsTextBox.
+                    If QuantityCaptionTextBox.Text = Label_QUANTITY_TEXT Then
+                        QuantityCaptionTextBox.Text = Label_TRADE_VALUE_WITHOUT_BRACK
                     End If
-                    퀵.Text = Constants.General.EMPTY_STRING
+                    QuantityFromLotsTextBox.Text = Constants.General.EMPTY_STRING
                 End If
             End If
 
             ' Board-lot rounding below applies only to DGCX, NSE, ZALVITRO, USE or MCX orders in the
             ' currency or commodities markets; every other case, and MCX commodities, rounds to a
             ' lot of 1.
-            If (Not (mobjBusinessLogic.EMS.GetExchangeId(큕.Text) <> Constants.General.EX_MCX_VALUE AndAlso mobjBusinessLogic.EMS.GetExchangeId(큕.Text) <> Constants.General.EX_DGCX_VALUE AndAlso mobjBusinessLogic.EMS.GetExchangeId(큕.Text) <> Constants.General.EX_NSE_VALUE AndAlso mobjBusinessLogic.EMS.GetExchangeId(큕.Text) <> Constants.General.EX_ZALVITRO_VALUE AndAlso mobjBusinessLogic.EMS.GetExchangeId(큕.Text) <> Global.큕.퀭.gobjSessionEMS.GetExchangeId(Constants.General.EX_USE) OrElse (mobjBusinessLogic.EMS.GetMarketId(mobjDerivativesOrderEntry.Market) <> Constants.General.MKT_CURRENCY_VALUE AndAlso mobjBusinessLogic.EMS.GetMarketId(mobjDerivativesOrderEntry.Market) <> Constants.General.MKT_COMMODITIES_VALUE)) OrElse (mobjBusinessLogic.EMS.GetExchangeId(큕.Text) = Constants.General.EX_MCX_VALUE AndAlso mobjBusinessLogic.EMS.GetMarketId(mobjDerivativesOrderEntry.Market) = Constants.General.MKT_COMMODITIES_VALUE)) Then
+            If (Not (mobjBusinessLogic.EMS.GetExchangeId(ExchangeListComboBox.Text) <> Constants.General.EX_MCX_VALUE AndAlso mobjBusinessLogic.EMS.GetExchangeId(ExchangeListComboBox.Text) <> Constants.General.EX_DGCX_VALUE AndAlso mobjBusinessLogic.EMS.GetExchangeId(ExchangeListComboBox.Text) <> Constants.General.EX_NSE_VALUE AndAlso mobjBusinessLogic.EMS.GetExchangeId(ExchangeListComboBox.Text) <> Constants.General.EX_ZALVITRO_VALUE AndAlso mobjBusinessLogic.EMS.GetExchangeId(ExchangeListComboBox.Text) <> Global.큕.퀭.gobjSessionEMS.GetExchangeId(Constants.General.EX_USE) OrElse (mobjBusinessLogic.EMS.GetMarketId(mobjDerivativesOrderEntry.Market) <> Constants.General.MKT_CURRENCY_VALUE AndAlso mobjBusinessLogic.EMS.GetMarketId(mobjDerivativesOrderEntry.Market) <> Constants.General.MKT_COMMODITIES_VALUE)) OrElse (mobjBusinessLogic.EMS.GetExchangeId(ExchangeListComboBox.Text) = Constants.General.EX_MCX_VALUE AndAlso mobjBusinessLogic.EMS.GetMarketId(mobjDerivativesOrderEntry.Market) = Constants.General.MKT_COMMODITIES_VALUE)) Then
                 intBoardLot = 1
             End If
 
             'calculation to set RemainingQuantity
             If (mobjDerivativesOrderEntry.Exchange <> Constants.General.EX_NSE OrElse mobjDerivativesOrderEntry.Market <> Constants.General.MKT_DERIVATIVE) Then
                 Dim dblPercent As Double = 0
-                ' A blank or non-positive preference at index 19 leaves 퀐 as it was.
+                ' A blank or non-positive preference at index 19 leaves RemainingQuantityTextBox as it was.
                 If (Not String.IsNullOrEmpty(mobjDerivativesOrderEntry.OrderPrefSettings(19).Trim())) Then
                     dblPercent = CDbl(mobjDerivativesOrderEntry.OrderPrefSettings(19))
                 End If
@@ -128,9 +128,9 @@ Partial Public Class BuySellFuturesControl
                                 End If
                             End If
                             If intPendingQty > 0 Then
-                                퀐.Text = CStr(intPendingQty)
+                                RemainingQuantityTextBox.Text = CStr(intPendingQty)
                             Else
-                                퀐.Text = Constants.General.EMPTY_STRING
+                                RemainingQuantityTextBox.Text = Constants.General.EMPTY_STRING
                             End If
                         End If
                     End If

@@ -1028,15 +1028,15 @@ Partial Class BuySellFuturesControl
 
     Friend WithEvents LotSizeTextBox As New GUI.cmpTextbox
 
-    Friend WithEvents 퀐 As New GUI.cmpTextbox
+    Friend WithEvents RemainingQuantityTextBox As New GUI.cmpTextbox
 
     Friend WithEvents ClientTypeTextBox As New GUI.cmpTextbox
 
-    Friend WithEvents 퀵 As New GUI.cmpTextbox
+    Friend WithEvents QuantityFromLotsTextBox As New GUI.cmpTextbox
 
     Friend WithEvents 큣 As New LoginBackOfficeIdControl.BackOffice
 
-    Friend WithEvents 큱 As New GUI.cmpTextbox
+    Friend WithEvents QuantityCaptionTextBox As New GUI.cmpTextbox
 
     Friend WithEvents ProductTypeTextBox As New GUI.cmpTextbox
 
@@ -1089,7 +1089,7 @@ Partial Class BuySellFuturesControl
     Friend WithEvents BackOffice As LoginBackOfficeIdControl.BackOffice
 
     ''' <summary>The exchange list that the commodity and currency checks read.</summary>
-    Friend WithEvents 큕 As New GUI.cmpCombobox
+    Friend WithEvents ExchangeListComboBox As New GUI.cmpCombobox
 
     ''' <summary>
     ''' The form of the good-till base date, which CDate reads back: the day as the masters show

@@ -21,7 +21,7 @@ Partial Public Class frmDeptOrderEntryPanel
     ''' mblnloadcomplete guard keeps it idle while BindComboItemssub or clearEstimateField rewrite
     ''' the text boxes.
     ''' </summary>
-    Private Sub calculateEstimates(ByVal e As Object, ByVal m As EventArgs)
+    Private Sub calculateEstimates(ByVal sender As Object, ByVal e As EventArgs)
 
         If mblnloadcomplete Then
             If Me.txtPrice.Text.Trim() <> "" Then
@@ -173,13 +173,13 @@ Partial Public Class frmDeptOrderEntryPanel
     ''' <summary>
     ''' Despite its name, this only refreshes the retention date, and only once loading is complete.
     ''' </summary>
-    Private Sub calculatePercentage(ByVal e As Object, ByVal m As EventArgs)
+    Private Sub calculatePercentage(ByVal sender As Object, ByVal e As EventArgs)
         If mblnloadcomplete Then
             Me.SetRetentionDate(Me.cmbOrderRetentionStatus.Text)
         End If
     End Sub
 
-    Private Sub getDeptContract(ByVal e As Object, ByVal m As EventArgs)
+    Private Sub getDeptContract(ByVal sender As Object, ByVal e As EventArgs)
 
         Dim trace As New StackTrace()
         Dim oNewDeptBond As Utilities.BOND
@@ -266,7 +266,7 @@ Partial Public Class frmDeptOrderEntryPanel
         End If
     End Sub
 
-    Private Sub getStockByISIN(ByVal e As Object, ByVal m As EventArgs)
+    Private Sub getStockByISIN(ByVal sender As Object, ByVal e As EventArgs)
         Dim trace As New StackTrace()
         Dim oNewDeptBond As Utilities.BOND
         Dim oldSegment As String = Nothing

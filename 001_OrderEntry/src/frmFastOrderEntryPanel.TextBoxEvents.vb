@@ -20,7 +20,7 @@ Partial Public Class frmFastOrderEntryPanel
     Dim _isCommodityTwoTicksDisabled As Boolean
     Dim _orderSettings() As String
 
-    Private Sub Txt_Price_TextChanged_Handler(ByVal e As Object, ByVal m As System.EventArgs)
+    Private Sub Txt_Price_TextChanged_Handler(ByVal sender As Object, ByVal e As System.EventArgs)
         ' While _IsPriceResetTextChanged is set, the handler does nothing, so a reset of the price
         ' does not switch the order type.
         If Not _IsPriceResetTextChanged Then
@@ -105,12 +105,12 @@ Partial Public Class frmFastOrderEntryPanel
     ''' <summary>
     ''' Selecting everything on focus lets typing replace the value instead of appending to it.
     ''' </summary>
-    Private Sub Txt_DisclosedQty_GotFocus_Handler(ByVal e As Object, ByVal m As System.EventArgs)
+    Private Sub Txt_DisclosedQty_GotFocus_Handler(ByVal sender As Object, ByVal e As System.EventArgs)
 
         txtDisclosedQty.SelectAll()
     End Sub
 
-    Private Sub txt_Qty_GotFocus_Handler(ByVal e As Object, ByVal m As System.EventArgs)
+    Private Sub txt_Qty_GotFocus_Handler(ByVal sender As Object, ByVal e As System.EventArgs)
 
         txtQty.SelectAll()
     End Sub
@@ -238,13 +238,13 @@ Partial Public Class frmFastOrderEntryPanel
 
     End Sub
 
-    Private Sub Txt_Number_GotFocus_Handler(ByVal e As Object, ByVal m As System.EventArgs)
+    Private Sub Txt_Number_GotFocus_Handler(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim no As System.Windows.Forms.TextBox
         Dim buildNumber() As String
         Dim SplitChar() As Char = New Char() {"."c, "-"c}
         Dim strNumber As New StringBuilder
         strNumber.Append(GetBlankPrice())
-        no = CType(e, System.Windows.Forms.TextBox)
+        no = CType(sender, System.Windows.Forms.TextBox)
         ' Only the numeric pieces between '.' and '-' are appended after GetBlankPrice(). For
         ' example, "-12.50" keeps 12 and 50 with no separator or sign. Empty pieces are not
         ' numeric and are dropped.
@@ -257,7 +257,7 @@ Partial Public Class frmFastOrderEntryPanel
         no.Text = strNumber.ToString()
     End Sub
 
-    Private Sub Txt_Price_DoubleClick_Handler(ByVal e As Object, ByVal m As System.EventArgs)
+    Private Sub Txt_Price_DoubleClick_Handler(ByVal sender As Object, ByVal e As System.EventArgs)
         If _Market = Constants.General.MKT_CURRENCY_VALUE Then
             If txtPrice.Text.Length > 5 Then
                 ' In currency, a price longer than 5 characters selects only its last

@@ -311,7 +311,7 @@ Partial Public Class frmListTrades
         Return lobjReturnObject
     End Function
 
-    Private Sub frmListTrades_Activated(ByVal e As Object, ByVal m As System.EventArgs) Handles Me.Activated
+    Private Sub frmListTrades_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
 
         LAST_FORM_TYPE = FormName.PopUpScreen
 
@@ -536,7 +536,7 @@ Partial Public Class frmListTrades
     ''' <param name="e"></param>
     ''' <param name="m"></param>
     ''' <remarks></remarks>
-    Private Sub frmListTrades_GotFocus(ByVal e As Object, ByVal m As System.EventArgs) Handles Me.GotFocus
+    Private Sub frmListTrades_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.GotFocus
         lstOrders.Focus()
     End Sub
 
@@ -720,7 +720,7 @@ Partial Public Class frmListTrades
     End Sub
 #End Region
 
-    Private Sub frmListTrades_LostFocus(ByVal e As Object, ByVal m As System.EventArgs) Handles Me.LostFocus
+    Private Sub frmListTrades_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.LostFocus
         ' Cleared on focus loss; Activated and most key presses set it again.
         FORM_EXPLICIT_CLOSE = False
     End Sub

@@ -467,7 +467,7 @@ Partial Public Class frmMDI
     ''' One-shot: the timer is stopped and disposed on its first tick, so the menu stays disabled
     ''' for one interval.
     ''' </summary>
-    Private Sub ReconnectTimer_Tick(ByVal e As System.Object, ByVal m As System.EventArgs)
+    Private Sub ReconnectTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If lblnReConnectSharedTimer = False AndAlso objMyMenuUserControl IsNot Nothing Then
             Call objMyMenuUserControl.EnableDisableReconnect(True)
         End If

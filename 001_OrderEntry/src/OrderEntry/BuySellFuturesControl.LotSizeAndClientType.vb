@@ -31,7 +31,7 @@ Partial Public Class BuySellFuturesControl
 #End Region
 
 #Region "Function"
-    Private Sub OnLotSizeChanged(ByVal e As Object, ByVal m As EventArgs)
+    Private Sub OnLotSizeChanged(ByVal sender As Object, ByVal e As EventArgs)
         ' Raised before the quantity is recalculated, and only in this mode.
         If mobjDerivativesOrderEntry.Mode = BuySellControlBase.ORDERENTRYMODES.LIMITMODE_WITH_QUANTITY_IN_LOTS_AND_REMAINING_QUANTITY Then
             RaiseEvent QuantityChanged(Me, LotSizeTextBox.Text)
@@ -139,7 +139,7 @@ Partial Public Class BuySellFuturesControl
         End If
     End Sub
 
-    Private Sub OnClientTypeChanged(ByVal e As Object, ByVal m As EventArgs)
+    Private Sub OnClientTypeChanged(ByVal sender As Object, ByVal e As EventArgs)
         Me.DoubleBuffered = True
 
         ' Lots-only mode keeps the back-office and product fields as they are.

@@ -245,7 +245,7 @@ Partial Public Class frmListOrders
             Dim lblnIsNumberofColumnInitialised As Boolean = lngOrderId > -1
             If lblnIsNumberofColumnInitialised Then
                 lstrOrdNum = lvwOrderList.SelectedItems(0).GetStringValue(lngOrderId, CType(OrderList.OrderNumber, String))
-                Dim lblnIsStringNumeric As Boolean = CStr(lstrOrdNum) IsNot Nothing AndAlso CStr(lstrOrdNum).Trim.Length > 0
+                Dim lblnIsStringNumeric As Boolean = lstrOrdNum IsNot Nothing AndAlso lstrOrdNum.Trim.Length > 0
                 If lblnIsStringNumeric Then
                     System.Windows.Forms.Clipboard.SetDataObject(lstrOrdNum)
                 End If
@@ -331,7 +331,7 @@ Partial Public Class frmListOrders
             Dim lblnIsNumberOfColumnInitialized As Boolean = lngOrderId > -1
             If lblnIsNumberOfColumnInitialized Then
                 lstrKey = lvwOrderList.SelectedItems(0).GetStringValue(lngOrderId, CType(OrderList.OrderNumber, String))
-                Dim lblnIsStringNumeric As Boolean = CStr(lstrKey) IsNot Nothing AndAlso CStr(lstrKey).Trim.Length > 0
+                Dim lblnIsStringNumeric As Boolean = lstrKey IsNot Nothing AndAlso lstrKey.Trim.Length > 0
                 If lblnIsStringNumeric Then
                 End If
             Else

@@ -293,8 +293,7 @@ Public Class frmChangePwd
         Dim regex As New Regex(pattern)
         ' IsMatch succeeds on a match anywhere in the input, so whole-password rules hold only if
         ' REG_EXP_PASSWORD is anchored.
-        Dim blnIsMatch As Boolean = regex.IsMatch(password)
-        Return blnIsMatch
+        Return regex.IsMatch(password)
     End Function
 
     Private Sub btnExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExit.Click

@@ -997,8 +997,7 @@ Module modMDI
         ' The expiry is resolved with the pintExchangeId argument, while GetScript uses the
         ' selector's ExchangeId.
         Dim mstrActualStrike As String = UtilitiesHelper.UtilityScript.GetActualStrikePrice(pobjSLBContractSelector.DisplayStrikePrice, pobjSLBContractSelector.MarketId)
-        Dim mobjScript As ContractBase = gobjUtilityScript.GetScript(pobjSLBContractSelector.ExchangeId, pobjSLBContractSelector.MarketId, pobjSLBContractSelector.Symbol, pobjSLBContractSelector.InstrumentName, gobjUtilityScript.GetLongExpiryDateForScript(pintExchangeId, pobjSLBContractSelector.ExpiryDate, pobjSLBContractSelector.MarketId), mstrActualStrike, pobjSLBContractSelector.OptionType)
-        Return mobjScript
+        Return gobjUtilityScript.GetScript(pobjSLBContractSelector.ExchangeId, pobjSLBContractSelector.MarketId, pobjSLBContractSelector.Symbol, pobjSLBContractSelector.InstrumentName, gobjUtilityScript.GetLongExpiryDateForScript(pintExchangeId, pobjSLBContractSelector.ExpiryDate, pobjSLBContractSelector.MarketId), mstrActualStrike, pobjSLBContractSelector.OptionType)
 
 
     End Function

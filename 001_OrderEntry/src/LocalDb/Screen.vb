@@ -2252,8 +2252,7 @@ Namespace LocalDb
 
             Private Shared Function ConvertIFFunc(ByVal pstrOriginalIFFunctionExpr As String) As String
 
-                Dim lStrFinalIFFunctionExpr As String = RemoveExtraSymbol(pstrOriginalIFFunctionExpr)
-                Return lStrFinalIFFunctionExpr
+                Return RemoveExtraSymbol(pstrOriginalIFFunctionExpr)
 
 
             End Function

@@ -15,7 +15,7 @@ Imports MiteVia
 
 #Region " frmExchangeErrorMessages Class "
 ''' <summary>
-''' TT-10556 Make New User Interface
+''' Make New User Interface
 ''' Based on old code
 ''' Renmerio Exchange Error Messages
 ''' </summary>

@@ -580,7 +580,7 @@ Partial Public Class frmListOrders
                     If (intCodeColScripToken <> -999) Then objSCashOrderInfo.Token = m_SelectOrder.SubItems(intCodeColScripToken).Text.Trim()
 
                     Dim lngVolume As Long = 0
-                    'EQT00061602 - Resolved the issue of Volume field getting displayed as "NANNANNANNAN"
+                    'Resolved the issue of Volume field getting displayed as "NANNANNANNAN"
                     'Condition used for checking whether the string received is numeric or not
                     If (intCodeColVolume <> -999) Then
                         ' Volume is copied only when numeric. Otherwise the property keeps its
@@ -592,7 +592,7 @@ Partial Public Class frmListOrders
                     End If
 
                     Dim lngDisclosed As Long = 0
-                    'EQT00061602 - Resolved the isue of Disclosed Volume fields getting displayed as "NANNANNANNAN"
+                    'Resolved the isue of Disclosed Volume fields getting displayed as "NANNANNANNAN"
                     'Condition used for cecking whether the string received is number or not
                     If (intCodeColDisclosedVolume <> -999) Then
                         If (IsNumeric(m_SelectOrder.SubItems(intCodeColDisclosedVolume).Text.Trim())) Then

@@ -353,7 +353,7 @@ Namespace Charon
                 If gdictHedgeScripGroupIDToModifiedGroup Is Nothing Then
                     gdictHedgeScripGroupIDToModifiedGroup = New Dictionary(Of String, String)
                 End If
-                '' Daily-7908 - Creation of separate market watch for arbitrage
+                '' Creation of separate market watch for arbitrage
                 Dim arrParameterNames As ArrayList = New ArrayList
                 Dim arrParameterValues As ArrayList = New ArrayList
 
@@ -373,7 +373,7 @@ Namespace Charon
                 arrParameterValues.Add(ParamConnection.LoginKeyValue)
                 arrParameterNames.Add(ParamConnection.ThickClientParameter)
                 arrParameterValues.Add(ParamConnection.ThickClientValue)
-                '' Daily-7908 - Creation of separate market watch for arbitrage
+                '' Creation of separate market watch for arbitrage
                 _ResponseStr = SendPostRequest(Constants.MarketwatchConstants.URL_LIST_ARBITRAGE_MARKET_WATCH, DirectCast(arrParameterNames.ToArray(GetType(String)), String()), DirectCast(arrParameterValues.ToArray(GetType(String)), String()), False, Nothing, False, EMPTY)
                 _RecordHelper = New RecordSplitter.RecordHelper(_ResponseStr)
                 ' Field 0 of record 0 is the success flag. On failure, field 1 holds the message
@@ -454,7 +454,7 @@ Namespace Charon
                             gdictHedgeScripGroupIDToModifiedGroup = New Dictionary(Of String, String)
                             gdictHedgeScripGroupIDToModifiedGroup.Add(_HedgeScripSymbol, String.Empty)
                         End If
-                        '' Daily-7908 - Creation of separate market watch for arbitrage
+                        '' Creation of separate market watch for arbitrage
                         If gdictSymbolToSymbolNoun Is Nothing Then
                             gdictSymbolToSymbolNoun = New Dictionary(Of String, String)
                         End If

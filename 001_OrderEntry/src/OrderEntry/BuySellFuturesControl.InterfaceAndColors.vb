@@ -39,7 +39,6 @@ Partial Public Class BuySellFuturesControl
         'Controls contain text such as "Order type" and "Validity", which was drawn twice in remote sessions, so DoubleBuffered is used.
         DoubleBuffered = True
 
-        'Bug No-8176
         objExchanges.InstrumentName = objBuySellRowData.InstrumentName
 
         objExchanges.Exchange = CType(ddcExchange, ComboBox).Text
@@ -177,7 +176,6 @@ Partial Public Class BuySellFuturesControl
                         ElseIf (objExchanges.OrderPrefSettings(17) = Constants.General.PickfromDervMktWatch) Then
                             CType(txtQuantity, TextBox).Text = CStr(lngQuantity)
                         ElseIf (objExchanges.OrderPrefSettings(17) = Constants.General.PickfromDefSet) Then
-                            'Bug id-4212
                             'A default quantity that is zero or empty is treated as no default value
                             If (objExchanges.OrderPrefSettings(18).Trim() <> UIConstants.GetQuantity() AndAlso CDbl(objExchanges.OrderPrefSettings(18)) > 0) Then
                                 ' Setting 18 acts as a lot multiplier. A saved default of 5 with a

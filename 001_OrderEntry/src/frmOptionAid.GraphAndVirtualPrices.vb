@@ -31,9 +31,9 @@ Partial Public Class frmOptionAid
     Private pHistoricalPrice As Double
     Private pObj As ContractBase
 
-    Private Sub QuantoteSuggestion(ByVal e As ContractBase)
+    Private Sub RequestContractQuote(ByVal pContract As ContractBase)
         Try
-            If e IsNot Nothing Then
+            If pContract IsNot Nothing Then
                 If chkEquity.Checked Then
                     Dim pSecurity As SecurityBase
                     Dim pToken As String = GetValue(OptionSearch.GetInstance.MarketIdColumnName, EMPTY_STRING)
@@ -44,10 +44,10 @@ Partial Public Class frmOptionAid
 
                     ' ZALVITRO contracts are looked up by Name and other exchanges by Symbol. The same
                     ' split is used for the strike price lookup.
-                    If e.ExchangeId = Constants.General.EX_ZALVITRO_VALUE Then
-                        pSecurity = objSymbolInfo.GetScript(e.ExchangeId, CInt(Constants.General.MKT_EQUITY_VALUE), e.Name, pSeg)
+                    If pContract.ExchangeId = Constants.General.EX_ZALVITRO_VALUE Then
+                        pSecurity = objSymbolInfo.GetScript(pContract.ExchangeId, CInt(Constants.General.MKT_EQUITY_VALUE), pContract.Name, pSeg)
                     Else
-                        pSecurity = objSymbolInfo.GetScript(e.ExchangeId, CInt(Constants.General.MKT_EQUITY_VALUE), e.Symbol, pSeg)
+                        pSecurity = objSymbolInfo.GetScript(pContract.ExchangeId, CInt(Constants.General.MKT_EQUITY_VALUE), pContract.Symbol, pSeg)
                     End If
 
                     ' The stored token is passed with False before it is overwritten. Reversing
@@ -65,11 +65,11 @@ Partial Public Class frmOptionAid
 
                     Dim pCurrentObj As ContractBase
 
-                    If e.ExchangeId = Constants.General.EX_ZALVITRO_VALUE Then
+                    If pContract.ExchangeId = Constants.General.EX_ZALVITRO_VALUE Then
                         ' Spaces are removed from the instrument name before the lookup.
-                        pCurrentObj = objSymbolInfo.GetScript(e.ExchangeId, CInt(Constants.General.MKT_DERIVATIVE_VALUE), e.Name.ToString, e.InstrumentName.Replace(" ", "").ToString, e.ExpiryDate.ToString, EMPTY_STRING, String.Empty, True)
+                        pCurrentObj = objSymbolInfo.GetScript(pContract.ExchangeId, CInt(Constants.General.MKT_DERIVATIVE_VALUE), pContract.Name.ToString, pContract.InstrumentName.Replace(" ", "").ToString, pContract.ExpiryDate.ToString, EMPTY_STRING, String.Empty, True)
                     Else
-                        pCurrentObj = objSymbolInfo.GetScript(e.ExchangeId, CInt(Constants.General.MKT_DERIVATIVE_VALUE), e.Symbol, e.InstrumentName.Replace(" ", "").ToString, e.ExpiryDate.ToString, EMPTY_STRING, String.Empty)
+                        pCurrentObj = objSymbolInfo.GetScript(pContract.ExchangeId, CInt(Constants.General.MKT_DERIVATIVE_VALUE), pContract.Symbol, pContract.InstrumentName.Replace(" ", "").ToString, pContract.ExpiryDate.ToString, EMPTY_STRING, String.Empty)
                     End If
 
 
@@ -85,13 +85,13 @@ Partial Public Class frmOptionAid
             Logger.WriteLog("Error in Sending Quote Request." & ex.Message)
         End Try
     End Sub
-    Private Sub StrocookPriceTable(ByVal e As ContractBase)
+    Private Sub ShowContract(ByVal pContract As ContractBase)
         Try
-            cmbShareBroker.SetExchangeMarket(e.ExchangeId, e.MarketId, EMPTY_STRING)
-            cmbShareBroker.InstrumentName = e.InstrumentName
-            cmbShareBroker.Symbol = e.Symbol
-            cmbShareBroker.ExpiryDate = e.DisplayExpiryDate
-            cmbShareBroker.DisplayStrikePrice = e.DisplayStrikePrice
+            cmbShareBroker.SetExchangeMarket(pContract.ExchangeId, pContract.MarketId, EMPTY_STRING)
+            cmbShareBroker.InstrumentName = pContract.InstrumentName
+            cmbShareBroker.Symbol = pContract.Symbol
+            cmbShareBroker.ExpiryDate = pContract.DisplayExpiryDate
+            cmbShareBroker.DisplayStrikePrice = pContract.DisplayStrikePrice
 
             If cmbShareBroker.ExpiryDate IsNot Nothing Then
                 ' Days to expiry go to TextBox3 for the pricing charts and are copied to TextBox4,
@@ -104,13 +104,13 @@ Partial Public Class frmOptionAid
             ' TextBox5 starts as a copy of the strike in TextBox1.
             TextBox5.Text = TextBox1.Text
 
-            cmbShareBroker.OptionType = e.OptionType
+            cmbShareBroker.OptionType = pContract.OptionType
 
             Dim strPrices As String()
             If cmbShareBroker.ExchangeId = Constants.General.EX_ZALVITRO_VALUE Then
-                strPrices = objSymbolInfo.GetStrikePrices(e.ExchangeId, e.Name, e.InstrumentName, e.ExpiryDate, e.MarketId, True)
+                strPrices = objSymbolInfo.GetStrikePrices(pContract.ExchangeId, pContract.Name, pContract.InstrumentName, pContract.ExpiryDate, pContract.MarketId, True)
             Else
-                strPrices = objSymbolInfo.GetStrikePrices(e.ExchangeId, e.Symbol, e.InstrumentName, e.ExpiryDate, e.MarketId, False)
+                strPrices = objSymbolInfo.GetStrikePrices(pContract.ExchangeId, pContract.Symbol, pContract.InstrumentName, pContract.ExpiryDate, pContract.MarketId, False)
             End If
 
             If strPrices.Length > 0 Then
@@ -222,7 +222,7 @@ Partial Public Class frmOptionAid
     End Sub
     Private Sub cmbShareBroker_ItemAdded(ByVal sender As System.Object, ByVal e As System.EventArgs)
         HighestGraphSection()
-        StrocookPriceTable(pObj)
+        ShowContract(pObj)
     End Sub
 #Region "Graph"
     Private Sub LoadOptionGraph()

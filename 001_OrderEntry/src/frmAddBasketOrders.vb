@@ -782,7 +782,7 @@ Public Class frmAddBasketOrders
 
     End Sub
 
-    Private Sub PreparePlaceBasketDetail(ByVal e As TradeType)
+    Private Sub PreparePlaceBasketDetail(ByVal pTradeType As TradeType)
 
         Try
             Dim lintItemCount As Integer
@@ -816,7 +816,7 @@ Public Class frmAddBasketOrders
 
                     Dim lobjFD As frmBasketTradeDetail
                     lobjFD = New frmBasketTradeDetail
-                    lobjFD.Flag = e
+                    lobjFD.Flag = pTradeType
 
                     ' Falls back to the logged-in user when the row has no user id.
                     lobjFD.USID = CStr(IIf(Not String.IsNullOrEmpty(mstrUserId), mstrUserId, ObjUserBean.UserId))

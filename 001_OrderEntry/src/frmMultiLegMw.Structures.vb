@@ -193,30 +193,30 @@ Partial Public Class frmMultiLegMW
         ' After an exception, an empty string is returned instead of a partial record.
         Return mStrBuldr.ToString
     End Function
-    Private Shared Function GetMarketWatchString(ByRef e As ZALRORO.LocalMarketWatch.MarketWatch) As String
+    Private Shared Function GetMarketWatchString(ByRef pobjMarketWatch As ZALRORO.LocalMarketWatch.MarketWatch) As String
         Try
             ' A VB array bound is the upper index, so this holds 20 slots. Only 0 to 18 are set,
             ' and the unset last slot joins as an empty trailing field.
             Dim mStrBuldr(MW_INFO.SIZE) As String
-            mStrBuldr(MW_INFO.MWID) = e.Id
-            mStrBuldr(MW_INFO.MWUSID) = e.UserId
-            mStrBuldr(MW_INFO.MWName) = e.Name
-            mStrBuldr(MW_INFO.MWSegmentId) = e.SegmentId
-            mStrBuldr(MW_INFO.MWFormat) = e.Format
-            mStrBuldr(MW_INFO.MWNoOfLegs) = e.NoOfLegs
-            mStrBuldr(MW_INFO.MWSortType) = e.SortType
-            mStrBuldr(MW_INFO.MWSortFrequency) = e.SortFrequency
-            mStrBuldr(MW_INFO.MWCreatedBy) = e.CreatedBy
-            mStrBuldr(MW_INFO.MWCreatedAt) = e.CreatedAt
-            mStrBuldr(MW_INFO.MWLastUpdatedBy) = e.LastUpdatedBy
-            mStrBuldr(MW_INFO.MWLastUpdatedAt) = e.LastUpdatedAt
-            mStrBuldr(MW_INFO.MWFIELD1) = e.Field1
-            mStrBuldr(MW_INFO.MWFIELD2) = e.Field2
-            mStrBuldr(MW_INFO.MWFIELD3) = e.Field3
-            mStrBuldr(MW_INFO.MWFIELD4) = e.Field4
-            mStrBuldr(MW_INFO.MWROWSTATE) = e.RowState
-            mStrBuldr(MW_INFO.MWType) = e.Type
-            mStrBuldr(MW_INFO.MWAdmin) = e.Admin
+            mStrBuldr(MW_INFO.MWID) = pobjMarketWatch.Id
+            mStrBuldr(MW_INFO.MWUSID) = pobjMarketWatch.UserId
+            mStrBuldr(MW_INFO.MWName) = pobjMarketWatch.Name
+            mStrBuldr(MW_INFO.MWSegmentId) = pobjMarketWatch.SegmentId
+            mStrBuldr(MW_INFO.MWFormat) = pobjMarketWatch.Format
+            mStrBuldr(MW_INFO.MWNoOfLegs) = pobjMarketWatch.NoOfLegs
+            mStrBuldr(MW_INFO.MWSortType) = pobjMarketWatch.SortType
+            mStrBuldr(MW_INFO.MWSortFrequency) = pobjMarketWatch.SortFrequency
+            mStrBuldr(MW_INFO.MWCreatedBy) = pobjMarketWatch.CreatedBy
+            mStrBuldr(MW_INFO.MWCreatedAt) = pobjMarketWatch.CreatedAt
+            mStrBuldr(MW_INFO.MWLastUpdatedBy) = pobjMarketWatch.LastUpdatedBy
+            mStrBuldr(MW_INFO.MWLastUpdatedAt) = pobjMarketWatch.LastUpdatedAt
+            mStrBuldr(MW_INFO.MWFIELD1) = pobjMarketWatch.Field1
+            mStrBuldr(MW_INFO.MWFIELD2) = pobjMarketWatch.Field2
+            mStrBuldr(MW_INFO.MWFIELD3) = pobjMarketWatch.Field3
+            mStrBuldr(MW_INFO.MWFIELD4) = pobjMarketWatch.Field4
+            mStrBuldr(MW_INFO.MWROWSTATE) = pobjMarketWatch.RowState
+            mStrBuldr(MW_INFO.MWType) = pobjMarketWatch.Type
+            mStrBuldr(MW_INFO.MWAdmin) = pobjMarketWatch.Admin
             Return String.Join(Constants.Constants.DELIMITER3, mStrBuldr)
         Catch
 

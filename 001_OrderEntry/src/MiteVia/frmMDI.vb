@@ -12,10 +12,10 @@ Partial Public Class frmMDI
 
 #Region "Event Handlers"
     ''' <summary>
-    ''' Converts order and trade stream messages in place by rewriting fields of e, updates the
+    ''' Converts order and trade stream messages in place by rewriting fields of pobjRecord, updates the
     ''' grids, deduplicates confirmations, and queues messages for streaming clients.
     ''' </summary>
-    Private Sub ProcessStreamMessage(ByRef e As RecordHelper)
+    Private Sub ProcessStreamMessage(ByRef pobjRecord As RecordHelper)
         Dim strRequestMessageType As String
         Dim strOrderNumber As String
         Dim strUserID As String = GetDummyUserId()
@@ -31,7 +31,7 @@ Partial Public Class frmMDI
         Dim strQuoteID As String
         Dim strValidTillDate As String = String.Empty
         Dim isMessageQueued As Boolean = False
-        Dim message As String = e.getField(0, 0).Trim()
+        Dim message As String = pobjRecord.getField(0, 0).Trim()
         Dim strSlbOrderVal As String = String.Empty
         Dim strRepoOrderVal As String = String.Empty
 
@@ -39,7 +39,7 @@ Partial Public Class frmMDI
             ' When neither stream is subscribed and streaming is not forced, the message is only
             ' logged. It can still be forwarded to clients at the end.
             If ((IsOrderStreamSubscribed OrElse IsTradeStreamSubscribed) OrElse IsStreamingForced) Then
-                strRequestMessageType = e.getField(0, 1).Trim()
+                strRequestMessageType = pobjRecord.getField(0, 1).Trim()
 
                 If (message = Constants.MessageIdentifiers.MESSAGE_ORDER_STREAM) Then
 
@@ -48,11 +48,11 @@ Partial Public Class frmMDI
                     Try
                         ' An odd-lot grab order returns here, so it reaches no grid and no client
                         ' queue, including the final forward.
-                        If (e.getField(0, 9).Trim() = Constants.General.ORDER_TYPE_ODDLOTGrab_VALUE) Then
+                        If (pobjRecord.getField(0, 9).Trim() = Constants.General.ORDER_TYPE_ODDLOTGrab_VALUE) Then
                             Return
                         End If
 
-                        If (e.getField(0, 9).Trim() = Constants.General.ORDER_TYPE_ODDLOTGrab_VALUE OrElse e.getField(0, 9).Trim() = Constants.General.ORDER_TYPE_ODDLOT_VALUE) Then
+                        If (pobjRecord.getField(0, 9).Trim() = Constants.General.ORDER_TYPE_ODDLOTGrab_VALUE OrElse pobjRecord.getField(0, 9).Trim() = Constants.General.ORDER_TYPE_ODDLOT_VALUE) Then
                             If (objOddLotDepth IsNot Nothing AndAlso Not objOddLotDepth.IsDisposed) Then
                                 objOddLotDepth.RefreshOddLotDepth()
                             End If
@@ -64,23 +64,23 @@ Partial Public Class frmMDI
                     ' example, field 3 is replaced by a display string on the next lines, but the
                     ' later exchange comparisons and keys must use the original code kept in
                     ' strRequestExchange.
-                    strQuoteID = e.getField(0, 2).Trim()
-                    strOrderNumber = e.getField(0, 8).Trim()
-                    strScripCode = e.getField(0, 52).Trim()
-                    strRequestExchange = e.getField(0, 3).Trim()
-                    e.setField(0, 3, UtilityObj.GetExchangeString(strRequestExchange))
-                    strRequestMarket = e.getField(0, 4).Trim()
-                    strALPHAOrderNumber = e.getField(0, 54).Trim()
-                    strValidTillDate = e.getField(0, 55).Trim()
-                    modifyRequestID = e.getField(0, 21).Trim()
+                    strQuoteID = pobjRecord.getField(0, 2).Trim()
+                    strOrderNumber = pobjRecord.getField(0, 8).Trim()
+                    strScripCode = pobjRecord.getField(0, 52).Trim()
+                    strRequestExchange = pobjRecord.getField(0, 3).Trim()
+                    pobjRecord.setField(0, 3, UtilityObj.GetExchangeString(strRequestExchange))
+                    strRequestMarket = pobjRecord.getField(0, 4).Trim()
+                    strALPHAOrderNumber = pobjRecord.getField(0, 54).Trim()
+                    strValidTillDate = pobjRecord.getField(0, 55).Trim()
+                    modifyRequestID = pobjRecord.getField(0, 21).Trim()
 
                     ' Field 84 carries the SLB or repo order value, depending on the market.
                     If (strRequestMarket = Constants.General.MKT_SLB_VALUE) Then
-                        strSlbOrderVal = e.getField(0, 84).Trim()
+                        strSlbOrderVal = pobjRecord.getField(0, 84).Trim()
                     End If
 
                     If (strRequestMarket = Constants.General.MKT_REPO_VALUE) Then
-                        strRepoOrderVal = e.getField(0, 84).Trim()
+                        strRepoOrderVal = pobjRecord.getField(0, 84).Trim()
                     End If
 
                     If (strRequestExchange = Constants.General.EX_USE_VALUE AndAlso UtilityEMS.GetSegmentIDBasedonInstrument(strALPHAOrderNumber, GetProductDerivative(), GetNAValue()) = Constants.General.SGT_FUTURES_VALUE) Then
@@ -94,32 +94,32 @@ Partial Public Class frmMDI
                     End If
 
                     ' The product is not trimmed here, so comparisons use Trim and ToUpper.
-                    strProduct = e.getField(0, 70)
+                    strProduct = pobjRecord.getField(0, 70)
 
                     If (strRequestMarket <> Constants.General.MKT_EQUITY_VALUE AndAlso strRequestMarket <> Constants.General.MKT_EGR_VALUE) Then
                         If strRequestMarket = Constants.General.MKT_REPO_VALUE Then
-                            e.setField(0, 4, GetMarketReverseRepo())
+                            pobjRecord.setField(0, 4, GetMarketReverseRepo())
                         Else
-                            e.setField(0, 4, UtilityObj.GetSegmentString(UtilityEMS.GetSegmentIDBasedonInstrument(strALPHAOrderNumber, strProduct, strRequestExchange)))
+                            pobjRecord.setField(0, 4, UtilityObj.GetSegmentString(UtilityEMS.GetSegmentIDBasedonInstrument(strALPHAOrderNumber, strProduct, strRequestExchange)))
                         End If
                     Else
                         If (strRequestMarket = Constants.General.MKT_EQUITY_VALUE) Then
                             If (strProduct.Trim.ToUpper = GetProductNormal()) Then
-                                e.setField(0, 4, GetSegmentCash())
+                                pobjRecord.setField(0, 4, GetSegmentCash())
                             ElseIf (strProduct.Trim.ToUpper = GetProductDAT()) Then
-                                e.setField(0, 4, GetSegmentSLBM())
+                                pobjRecord.setField(0, 4, GetSegmentSLBM())
                             Else
-                                e.setField(0, 4, GetSegmentEquity())
+                                pobjRecord.setField(0, 4, GetSegmentEquity())
                             End If
                         Else
-                            e.setField(0, 4, GetSegmentEGR())
+                            pobjRecord.setField(0, 4, GetSegmentEGR())
                         End If
                     End If
 
                     ' The segment in field 5 is not rewritten, so it is read after the market
                     ' rewrite.
-                    strRequestSegment = e.getField(0, 5).Trim()
-                    strRequestOrderPrice = e.getField(0, 15).Trim
+                    strRequestSegment = pobjRecord.getField(0, 5).Trim()
+                    strRequestOrderPrice = pobjRecord.getField(0, 15).Trim
 
                     ' Prices arrive as scaled integers, and the string is converted numerically
                     ' for the zero test and the division. For example, currency 1234567 / 10000
@@ -128,119 +128,119 @@ Partial Public Class frmMDI
                     ' price is left unchanged.
                     If (Not strRequestOrderPrice Is Nothing AndAlso strRequestOrderPrice <> 0) Then
                         If (strRequestMarket = Constants.General.MKT_CURRENCY_VALUE) Then
-                            e.setField(0, 15, FormatNumber(strRequestOrderPrice / 10000, 4))
+                            pobjRecord.setField(0, 15, FormatNumber(strRequestOrderPrice / 10000, 4))
                         ElseIf (strRequestMarket = Constants.General.MKT_COMMODITIES_VALUE AndAlso strRequestExchange = Constants.General.EX_ZALVITRO_VALUE) Then
-                            e.setField(0, 15, FormatNumber(strRequestOrderPrice / 10000, 2))
+                            pobjRecord.setField(0, 15, FormatNumber(strRequestOrderPrice / 10000, 2))
                         ElseIf (strRequestMarket = Constants.General.MKT_COMMODITIES_VALUE AndAlso strRequestExchange = Constants.General.EX_NSE_VALUE) Then
-                            e.setField(0, 15, FormatNumber(strRequestOrderPrice / 100, 2))
+                            pobjRecord.setField(0, 15, FormatNumber(strRequestOrderPrice / 100, 2))
                         Else
-                            e.setField(0, 15, FormatNumber(strRequestOrderPrice / 100, 2))
+                            pobjRecord.setField(0, 15, FormatNumber(strRequestOrderPrice / 100, 2))
                         End If
                     End If
 
-                    strbookType = e.getField(0, 60).Trim
+                    strbookType = pobjRecord.getField(0, 60).Trim
 
                     ' A normal book maps to ATP and anything else maps to EOD. In this branch the
                     ' repo or SLB value from field 84 is written even when it equals the NA value.
                     ' The SLB check comes last, so it wins over the ATP value.
                     If (strbookType = GetNormalExchangeCode()) Then
                         If (strRequestMarket = Constants.General.MKT_REPO_VALUE) Then
-                            e.setField(0, 60, strRepoOrderVal)
+                            pobjRecord.setField(0, 60, strRepoOrderVal)
                         Else
-                            e.setField(0, 60, GetMarketTypeAtp())
+                            pobjRecord.setField(0, 60, GetMarketTypeAtp())
                         End If
 
                         If (strRequestMarket = Constants.General.MKT_SLB_VALUE) Then
-                            e.setField(0, 60, strSlbOrderVal)
+                            pobjRecord.setField(0, 60, strSlbOrderVal)
                         End If
                     Else
                         If (strRequestMarket = Constants.General.MKT_EGR_VALUE) Then
                             ' EGR prices in fields 10 and 11 are scaled by 10000, so 1250000
                             ' becomes 125. This applies only when the book is not normal.
-                            Dim Price = CDec(e.getField(0, 10).Trim()) / 10000
-                            Dim PriceTwo = CDec(e.getField(0, 11).Trim()) / 10000
+                            Dim Price = CDec(pobjRecord.getField(0, 10).Trim()) / 10000
+                            Dim PriceTwo = CDec(pobjRecord.getField(0, 11).Trim()) / 10000
 
-                            e.setField(0, 10, Price)
-                            e.setField(0, 11, PriceTwo)
+                            pobjRecord.setField(0, 10, Price)
+                            pobjRecord.setField(0, 11, PriceTwo)
                         End If
                         ' In the non-normal branch, a repo or SLB value replaces EOD only when it
                         ' is not the NA value.
                         If (strRequestMarket = Constants.General.MKT_REPO_VALUE AndAlso strRepoOrderVal <> GetNAValue()) Then
-                            e.setField(0, 60, strRepoOrderVal)
+                            pobjRecord.setField(0, 60, strRepoOrderVal)
                         Else
-                            e.setField(0, 60, GetMarketTypeEOD())
+                            pobjRecord.setField(0, 60, GetMarketTypeEOD())
                         End If
 
                         If (strRequestMarket = Constants.General.MKT_SLB_VALUE AndAlso strSlbOrderVal <> GetNAValue()) Then
-                            e.setField(0, 60, strSlbOrderVal)
+                            pobjRecord.setField(0, 60, strSlbOrderVal)
                         End If
                     End If
 
-                    Dim strSLBnorpalMatchType As String = e.getField(0, 9).Trim()
+                    Dim strSLBnorpalMatchType As String = pobjRecord.getField(0, 9).Trim()
                     ' For the client match type, ZALVITRO SLB maps to the AT match type and other
                     ' markets map to SLB normal.
                     If (strSLBnorpalMatchType = GetNormalExchangeCode()) Then
-                        e.setField(0, 9, GetATMatchType())
+                        pobjRecord.setField(0, 9, GetATMatchType())
                     ElseIf (strSLBnorpalMatchType = GetSLBMTFTAId()) Then
-                        e.setField(0, 9, GetSLBMatchTypeFTA())
+                        pobjRecord.setField(0, 9, GetSLBMatchTypeFTA())
                     ElseIf (strSLBnorpalMatchType = GetSLBMTBOEId()) Then
-                        e.setField(0, 9, GetSLBMTBOE())
+                        pobjRecord.setField(0, 9, GetSLBMTBOE())
                     ElseIf (strSLBnorpalMatchType = GetMatchTypeClient()) Then
                         If (strRequestExchange = Constants.General.EX_ZALVITRO_VALUE And strRequestMarket = Constants.General.MKT_SLB_VALUE) Then
-                            e.setField(0, 9, GetATMatchType())
+                            pobjRecord.setField(0, 9, GetATMatchType())
                         Else
-                            e.setField(0, 9, GetSLBMatchTypeNormal())
+                            pobjRecord.setField(0, 9, GetSLBMatchTypeNormal())
                         End If
                     ElseIf (strSLBnorpalMatchType = GetSLBMTFTDId()) Then
-                        e.setField(0, 9, GetSLBMTFTD())
+                        pobjRecord.setField(0, 9, GetSLBMTFTD())
                     ElseIf (strSLBnorpalMatchType = GetSLBMTFTTId()) Then
-                        e.setField(0, 9, GetSLBMatchTypeFTT())
+                        pobjRecord.setField(0, 9, GetSLBMatchTypeFTT())
                     ElseIf (strSLBnorpalMatchType = GetSLBMTTSlbId()) Then
-                        e.setField(0, 9, GetSLBMatchTypeSTMTFTO())
+                        pobjRecord.setField(0, 9, GetSLBMatchTypeSTMTFTO())
                     End If
                     If (strRequestMarket = Constants.General.MKT_OFS_VALUE) Then
                         ' This compares the raw code saved before the mapping above, not the
                         ' rewritten field 9. For OFS it therefore overrides the FTA and normal
                         ' mappings that were just written.
                         If (strSLBnorpalMatchType = GetSLBMTFTAId()) Then
-                            e.setField(0, 9, GetSLBMatchTypeFTAOFS())
+                            pobjRecord.setField(0, 9, GetSLBMatchTypeFTAOFS())
                         ElseIf (strSLBnorpalMatchType = GetNormalExchangeCode()) Then
-                            e.setField(0, 9, GetATMatchTypeOFS())
+                            pobjRecord.setField(0, 9, GetATMatchTypeOFS())
                         End If
                     End If
 
-                    strRequestOrderPrice = e.getField(0, 16)
+                    strRequestOrderPrice = pobjRecord.getField(0, 16)
                     ' Field 16 is read untrimmed. An empty or missing value is replaced by the
                     ' normal order flow value instead of being scaled.
                     If (Not strRequestOrderPrice Is Nothing AndAlso strRequestOrderPrice.Trim.Length > 0) Then
                         If (strRequestMarket = Constants.General.MKT_CURRENCY_VALUE) Then
-                            e.setField(0, 16, FormatNumber(strRequestOrderPrice / 10000, 4))
+                            pobjRecord.setField(0, 16, FormatNumber(strRequestOrderPrice / 10000, 4))
                         ElseIf (strRequestMarket = Constants.General.MKT_COMMODITIES_VALUE AndAlso strRequestExchange = Constants.General.EX_ZALVITRO_VALUE) Then
-                            e.setField(0, 16, FormatNumber(strRequestOrderPrice / 10000, 2))
+                            pobjRecord.setField(0, 16, FormatNumber(strRequestOrderPrice / 10000, 2))
                         ElseIf (strRequestMarket = Constants.General.MKT_COMMODITIES_VALUE AndAlso strRequestExchange = Constants.General.EX_NSE_VALUE) Then
-                            e.setField(0, 16, FormatNumber(strRequestOrderPrice / 100, 2))
+                            pobjRecord.setField(0, 16, FormatNumber(strRequestOrderPrice / 100, 2))
                         Else
-                            e.setField(0, 16, FormatNumber(strRequestOrderPrice / 100, 2))
+                            pobjRecord.setField(0, 16, FormatNumber(strRequestOrderPrice / 100, 2))
                         End If
                     Else
-                        e.setField(0, 16, GetOrderFlowNormal())
+                        pobjRecord.setField(0, 16, GetOrderFlowNormal())
                     End If
 
-                    Dim strTimeInForce As String = e.getField(0, 28).Trim
+                    Dim strTimeInForce As String = pobjRecord.getField(0, 28).Trim
                     ' Any time-in-force other than the normal code is shown as CXL.
                     If (strTimeInForce = GetNormalExchangeCode()) Then
-                        e.setField(0, 28, GetTimeInForceDay())
+                        pobjRecord.setField(0, 28, GetTimeInForceDay())
                     Else
-                        e.setField(0, 28, GetTimeInForceCXL())
+                        pobjRecord.setField(0, 28, GetTimeInForceCXL())
                     End If
 
-                    Dim reserveQty = e.getField(0, 58).Trim()
+                    Dim reserveQty = pobjRecord.getField(0, 58).Trim()
 
                     ' IsNumeric guards CInt. A reserve quantity of -1 is replaced by the normal
                     ' order flow value, and other numbers are kept.
                     If (Not reserveQty Is Nothing AndAlso IsNumeric(reserveQty)) Then
                         If (CInt(reserveQty) = -1) Then
-                            e.setField(0, 58, GetOrderFlowNormal())
+                            pobjRecord.setField(0, 58, GetOrderFlowNormal())
                         End If
                     End If
 
@@ -249,13 +249,13 @@ Partial Public Class frmMDI
                     If (Not strProduct Is Nothing AndAlso strProduct.Trim.Length > 0) Then
 
                         If (strProduct.Trim.ToUpper = GetProductDerivative()) Then
-                            e.setField(0, 70, GetMarketTypeFuture())
+                            pobjRecord.setField(0, 70, GetMarketTypeFuture())
                         ElseIf (strProduct.Trim.ToUpper = GetProductNormal()) Then
-                            e.setField(0, 70, GetMarketTypeCash())
+                            pobjRecord.setField(0, 70, GetMarketTypeCash())
                         ElseIf (strProduct.Trim.ToUpper = GetProductDAT()) Then
-                            e.setField(0, 70, GetMarketTypeMTF())
+                            pobjRecord.setField(0, 70, GetMarketTypeMTF())
                         Else
-                            e.setField(0, 70, GetEQDATermValue())
+                            pobjRecord.setField(0, 70, GetEQDATermValue())
                         End If
 
                     End If
@@ -263,9 +263,9 @@ Partial Public Class frmMDI
                     ' From here strRequestMarket holds the raw field 71 value rather than the
                     ' field 4 market code. The dedup key and every later grid call in this branch
                     ' use this value.
-                    strRequestMarket = e.getField(0, 71)
+                    strRequestMarket = pobjRecord.getField(0, 71)
                     If (Not strRequestMarket Is Nothing AndAlso strRequestMarket.Trim.Length > 0) Then
-                        e.setField(0, 71, UtilityObj.GetMarketString(strRequestMarket))
+                        pobjRecord.setField(0, 71, UtilityObj.GetMarketString(strRequestMarket))
                     End If
 
                     Dim orderKey As String = GetNAValue()
@@ -293,20 +293,20 @@ Partial Public Class frmMDI
 
                             Case StockConstants.ORDER_ENTRY_CONFIRMATION, StockConstants.ORDER_MODIFICATION_CONFIRMATION, StockConstants.ORDER_PRICE_CONFIRMATION
 
-                                Me.UpdateOrderStreamGrid(strRequestMarket, strOrderNumber, strScripCode, strRequestExchange, strRequestSegment, GetNAValue(), strRequestMessageType, e)
-                                Me.UpdateAtBestOrderStreamGrid(GetOrdStrmAtBest(), strScripCode, strRequestSegment, strRequestExchange, strRequestMarket, strOrderNumber, GetNAValue(), strRequestMessageType, e, GetNAValue())
+                                Me.UpdateOrderStreamGrid(strRequestMarket, strOrderNumber, strScripCode, strRequestExchange, strRequestSegment, GetNAValue(), strRequestMessageType, pobjRecord)
+                                Me.UpdateAtBestOrderStreamGrid(GetOrdStrmAtBest(), strScripCode, strRequestSegment, strRequestExchange, strRequestMarket, strOrderNumber, GetNAValue(), strRequestMessageType, pobjRecord, GetNAValue())
 
                                 If (blnLoadAllOpenOrders = True AndAlso CDbl(strRequestMessageType) = StockConstants.ORDER_ENTRY_CONFIRMATION) Then
-                                    Me.UpdateOpenOrdersGrid(e)
+                                    Me.UpdateOpenOrdersGrid(pobjRecord)
                                 End If
 
                             Case StockConstants.ORDER_CANCELLATION_CONFIRMATION
 
                                 ' A cancellation blanks the quote ID with the NA value before the
                                 ' grids are updated.
-                                e.setField(0, 2, GetNAValue())
-                                Me.UpdateOrderStreamGrid(strRequestMarket, strOrderNumber, strScripCode, strRequestExchange, strRequestSegment, GetNAValue(), strRequestMessageType, e)
-                                Me.UpdateAtBestOrderStreamGrid(GetOrdStrmAtBest(), strScripCode, strRequestSegment, strRequestExchange, strRequestMarket, strOrderNumber, GetNAValue(), strRequestMessageType, e, GetNAValue())
+                                pobjRecord.setField(0, 2, GetNAValue())
+                                Me.UpdateOrderStreamGrid(strRequestMarket, strOrderNumber, strScripCode, strRequestExchange, strRequestSegment, GetNAValue(), strRequestMessageType, pobjRecord)
+                                Me.UpdateAtBestOrderStreamGrid(GetOrdStrmAtBest(), strScripCode, strRequestSegment, strRequestExchange, strRequestMarket, strOrderNumber, GetNAValue(), strRequestMessageType, pobjRecord, GetNAValue())
 
                                 ' Each modify request ID is recorded once. The list is created on
                                 ' first use.
@@ -348,7 +348,7 @@ Partial Public Class frmMDI
                             End Select
 
                             ' Streaming Passing To Clients
-                            Dim orderArrivedEventArgs As New MessageArrivedEventArgs(e.GetActualData().ToString())
+                            Dim orderArrivedEventArgs As New MessageArrivedEventArgs(pobjRecord.GetActualData().ToString())
                             If (objStreamQueue IsNot Nothing) Then
                                 isMessageQueued = True
                                 objStreamQueue.Enqueue(orderArrivedEventArgs)
@@ -371,7 +371,7 @@ Partial Public Class frmMDI
                         Case StockConstants.ORDER_MIRAGE
 
                         Case Else
-                            Me.UpdateTransactionConfirmGrid(e, strRequestMessageType)
+                            Me.UpdateTransactionConfirmGrid(pobjRecord, strRequestMessageType)
 
                     End Select
 
@@ -379,27 +379,27 @@ Partial Public Class frmMDI
 
                     ' Trade messages use different field positions from order messages for the
                     ' order number, user, scrip, instrument, SLB value and product.
-                    strOrderNumber = e.getField(0, 11).Trim
-                    strUserID = e.getField(0, 2).Trim
-                    strScripCode = e.getField(0, 31).Trim()
+                    strOrderNumber = pobjRecord.getField(0, 11).Trim
+                    strUserID = pobjRecord.getField(0, 2).Trim
+                    strScripCode = pobjRecord.getField(0, 31).Trim()
 
-                    strRequestExchange = e.getField(0, 3).Trim()
-                    e.setField(0, 3, UtilityObj.GetExchangeString(strRequestExchange))
-                    strRequestMarket = e.getField(0, 4).Trim()
-                    strALPHAOrderNumber = e.getField(0, 35).Trim()
+                    strRequestExchange = pobjRecord.getField(0, 3).Trim()
+                    pobjRecord.setField(0, 3, UtilityObj.GetExchangeString(strRequestExchange))
+                    strRequestMarket = pobjRecord.getField(0, 4).Trim()
+                    strALPHAOrderNumber = pobjRecord.getField(0, 35).Trim()
 
                     If (strRequestMarket = Constants.General.MKT_SLB_VALUE) Then
-                        strSlbOrderVal = e.getField(0, 59).Trim()
+                        strSlbOrderVal = pobjRecord.getField(0, 59).Trim()
                     End If
 
                     ' A blank product is treated as derivative for the segment and product mapping
                     ' below.
-                    If (String.IsNullOrWhiteSpace(e.getField(0, 42))) Then
+                    If (String.IsNullOrWhiteSpace(pobjRecord.getField(0, 42))) Then
 
                         strProduct = GetProductDerivative()
 
                     Else
-                        strProduct = e.getField(0, 42).Trim
+                        strProduct = pobjRecord.getField(0, 42).Trim
                     End If
 
                     If (strRequestMarket = Constants.General.MKT_REPO_VALUE OrElse strRequestMarket = Constants.General.MKT_EGR_VALUE) Then
@@ -407,36 +407,36 @@ Partial Public Class frmMDI
                         If (strRequestMarket = Constants.General.MKT_REPO_VALUE) Then
 
                             ' Repo trades show the NA value as their market.
-                            e.setField(0, 4, GetNAValue())
+                            pobjRecord.setField(0, 4, GetNAValue())
 
                         Else
 
-                            e.setField(0, 4, GetSegmentEGR())
+                            pobjRecord.setField(0, 4, GetSegmentEGR())
 
                         End If
                     Else
 
                         If (strProduct.Trim.ToUpper = GetProductNormal()) Then
 
-                            e.setField(0, 4, GetSegmentCash())
+                            pobjRecord.setField(0, 4, GetSegmentCash())
 
                         ElseIf (strProduct.Trim.ToUpper = GetProductDAT()) Then
 
-                            e.setField(0, 4, GetSegmentSLBM())
+                            pobjRecord.setField(0, 4, GetSegmentSLBM())
 
                         Else
 
                             ' A product other than normal or DAT takes its segment from the
                             ' instrument lookup.
-                            e.setField(0, 4, UtilityObj.GetSegmentString(UtilityEMS.GetSegmentIDBasedonInstrument(strALPHAOrderNumber, strProduct, strRequestExchange)))
+                            pobjRecord.setField(0, 4, UtilityObj.GetSegmentString(UtilityEMS.GetSegmentIDBasedonInstrument(strALPHAOrderNumber, strProduct, strRequestExchange)))
 
                         End If
                     End If
 
-                    strRequestSegment = e.getField(0, 5).Trim()
-                    strValidTillDate = e.getField(0, 36).Trim
+                    strRequestSegment = pobjRecord.getField(0, 5).Trim()
+                    strValidTillDate = pobjRecord.getField(0, 36).Trim
 
-                    strRequestOrderPrice = e.getField(0, 10).Trim
+                    strRequestOrderPrice = pobjRecord.getField(0, 10).Trim
 
                     Dim tradeKey As String = GetNAValue()
 
@@ -458,69 +458,69 @@ Partial Public Class frmMDI
 
                     If (Not strRequestOrderPrice Is Nothing AndAlso strRequestOrderPrice <> 0) Then
                         If (strRequestMarket = Constants.General.MKT_CURRENCY_VALUE) Then
-                            e.setField(0, 10, FormatNumber(strRequestOrderPrice / 10000, 4))
+                            pobjRecord.setField(0, 10, FormatNumber(strRequestOrderPrice / 10000, 4))
                         ElseIf (strRequestMarket = Constants.General.MKT_COMMODITIES_VALUE AndAlso strRequestExchange = Constants.General.EX_ZALVITRO_VALUE) Then
-                            e.setField(0, 10, FormatNumber(strRequestOrderPrice / 10000, 2))
+                            pobjRecord.setField(0, 10, FormatNumber(strRequestOrderPrice / 10000, 2))
                         ElseIf (strRequestMarket = Constants.General.MKT_COMMODITIES_VALUE AndAlso strRequestExchange = Constants.General.EX_NSE_VALUE) Then
-                            e.setField(0, 10, FormatNumber(strRequestOrderPrice / 100, 2))
+                            pobjRecord.setField(0, 10, FormatNumber(strRequestOrderPrice / 100, 2))
                         Else
-                            e.setField(0, 10, FormatNumber(strRequestOrderPrice / 100, 2))
+                            pobjRecord.setField(0, 10, FormatNumber(strRequestOrderPrice / 100, 2))
                         End If
                     End If
 
-                    Dim strExpiryDate As String = e.getField(0, 6).Trim()
+                    Dim strExpiryDate As String = pobjRecord.getField(0, 6).Trim()
                     ' Field 6 holds the expiry as a number. Only positive values are converted,
                     ' and USE, ZALVITRO, MCX and NCDEX pass True to the converter.
                     If (Not strExpiryDate Is Nothing AndAlso CDbl(strExpiryDate) > 0) Then
                         If (strRequestExchange = Constants.General.EX_USE_VALUE OrElse strRequestExchange = Constants.General.EX_ZALVITRO_VALUE OrElse strRequestExchange = Constants.General.EX_MCX_VALUE) OrElse strRequestExchange = Constants.General.EX_NCDEX_VALUE Then
 
-                            e.setField(0, 6, LocalDbUtility.ConvertLongToStringDate(strExpiryDate, True))
+                            pobjRecord.setField(0, 6, LocalDbUtility.ConvertLongToStringDate(strExpiryDate, True))
                         Else
-                            e.setField(0, 6, LocalDbUtility.ConvertLongToStringDate(strExpiryDate, False))
+                            pobjRecord.setField(0, 6, LocalDbUtility.ConvertLongToStringDate(strExpiryDate, False))
                         End If
                     End If
 
                     ' This compares strProduct untrimmed and case-sensitive against the derivative
                     ' code. Any product not recognised here is shown as Future.
                     If (strProduct = GetProductDerivativeCode()) Then
-                        e.setField(0, 42, GetEQDATermValue())
+                        pobjRecord.setField(0, 42, GetEQDATermValue())
                     ElseIf (strProduct.Trim.ToUpper = GetProductNormal()) Then
-                        e.setField(0, 42, GetMarketTypeCash())
+                        pobjRecord.setField(0, 42, GetMarketTypeCash())
                     ElseIf (strProduct.Trim.ToUpper = GetProductDAT()) Then
-                        e.setField(0, 42, GetMarketTypeMTF())
+                        pobjRecord.setField(0, 42, GetMarketTypeMTF())
                     Else
-                        e.setField(0, 42, GetMarketTypeFuture())
+                        pobjRecord.setField(0, 42, GetMarketTypeFuture())
                     End If
 
-                    strbookType = e.getField(0, 41).Trim()
+                    strbookType = pobjRecord.getField(0, 41).Trim()
 
                     ' For repo, the mapping is reversed from other markets. A normal book becomes
                     ' BuyIn EOD and anything else becomes BuyIn ATP.
                     If (strRequestMarket = Constants.General.MKT_REPO_VALUE) Then
                         If (strbookType = GetNormalExchangeCode()) Then
-                            e.setField(0, 41, GetMarketTypeBuyInEOD())
+                            pobjRecord.setField(0, 41, GetMarketTypeBuyInEOD())
                         Else
-                            e.setField(0, 41, GetMarketTypeBuyInATP())
+                            pobjRecord.setField(0, 41, GetMarketTypeBuyInATP())
                         End If
                     Else
 
                         If (strbookType = GetNormalExchangeCode()) Then
-                            e.setField(0, 41, GetMarketTypeAtp())
+                            pobjRecord.setField(0, 41, GetMarketTypeAtp())
                         Else
-                            e.setField(0, 41, GetMarketTypeEOD())
+                            pobjRecord.setField(0, 41, GetMarketTypeEOD())
                         End If
                     End If
 
                     ' A non-NA SLB value overrides the book type mapping above.
                     If (strRequestMarket = Constants.General.MKT_SLB_VALUE AndAlso strSlbOrderVal <> GetNAValue()) Then
-                        e.setField(0, 41, strSlbOrderVal)
+                        pobjRecord.setField(0, 41, strSlbOrderVal)
                     End If
 
-                    Dim reserveQty = e.getField(0, 39).Trim()
+                    Dim reserveQty = pobjRecord.getField(0, 39).Trim()
 
                     If (Not reserveQty Is Nothing AndAlso IsNumeric(reserveQty)) Then
                         If (CInt(reserveQty) = -1) Then
-                            e.setField(0, 39, GetOrderFlowNormal())
+                            pobjRecord.setField(0, 39, GetOrderFlowNormal())
                         End If
                     End If
 
@@ -539,9 +539,9 @@ Partial Public Class frmMDI
                                 ' and the final forward.
                                 If (strValidTillDate.Length > 10 AndAlso strRequestExchange = Constants.General.EX_USE_VALUE AndAlso UtilityEMS.GetSegmentIDBasedonInstrument(strALPHAOrderNumber, GetProductDerivative(), GetNAValue()) = Constants.General.SGT_FUTURES_VALUE) Then
                                     If (CLng(strOrderNumber) > 0) Then
-                                        Me.UpdateOrderStreamGrid(strRequestMarket, strOrderNumber, strScripCode, strRequestExchange, strRequestSegment, strUserID, strRequestMessageType, e)
-                                        Me.UpdateAtBestOrderStreamGrid(GetOrdStrmAtBest(), strScripCode, strRequestSegment, strRequestExchange, strRequestMarket, strOrderNumber, GetNAValue(), strRequestMessageType, e, GetNAValue())
-                                        Me.UpdateTransactionConfirmGrid(e, strRequestMessageType)
+                                        Me.UpdateOrderStreamGrid(strRequestMarket, strOrderNumber, strScripCode, strRequestExchange, strRequestSegment, strUserID, strRequestMessageType, pobjRecord)
+                                        Me.UpdateAtBestOrderStreamGrid(GetOrdStrmAtBest(), strScripCode, strRequestSegment, strRequestExchange, strRequestMarket, strOrderNumber, GetNAValue(), strRequestMessageType, pobjRecord, GetNAValue())
+                                        Me.UpdateTransactionConfirmGrid(pobjRecord, strRequestMessageType)
                                         Return
                                     End If
                                 End If
@@ -549,25 +549,25 @@ Partial Public Class frmMDI
                                 ' ZALVITRO SLB trades use the dedicated SLB grid and get no at-best
                                 ' update.
                                 If (strRequestExchange = Constants.General.EX_ZALVITRO_VALUE AndAlso strRequestMarket = Constants.General.MKT_SLB_VALUE) Then
-                                    Me.UpdateSLBTradeStreamGrid(strUserID, strScripCode, strRequestExchange, strRequestSegment, strOrderNumber, e)
+                                    Me.UpdateSLBTradeStreamGrid(strUserID, strScripCode, strRequestExchange, strRequestSegment, strOrderNumber, pobjRecord)
                                 Else
-                                    Me.UpdateTradeStreamGrid(strUserID, strScripCode, strRequestExchange, strRequestSegment, strOrderNumber, e)
-                                    Me.UpdateAtBestOrderStreamGrid(GetTrdStrmAtBest(), strScripCode, strRequestSegment, strRequestExchange, strRequestMarket, strOrderNumber, strUserID, strRequestMessageType, e, GetNAValue())
+                                    Me.UpdateTradeStreamGrid(strUserID, strScripCode, strRequestExchange, strRequestSegment, strOrderNumber, pobjRecord)
+                                    Me.UpdateAtBestOrderStreamGrid(GetTrdStrmAtBest(), strScripCode, strRequestSegment, strRequestExchange, strRequestMarket, strOrderNumber, strUserID, strRequestMessageType, pobjRecord, GetNAValue())
                                 End If
 
                             End If
 
-                            Me.UpdateOrderStreamGrid(strRequestMarket, strOrderNumber, strScripCode, strRequestExchange, strRequestSegment, strUserID, strRequestMessageType, e)
-                            Me.UpdateAtBestOrderStreamGrid(GetOrdStrmAtBest(), strScripCode, strRequestSegment, strRequestExchange, strRequestMarket, strOrderNumber, GetNAValue(), strRequestMessageType, e, GetNAValue())
+                            Me.UpdateOrderStreamGrid(strRequestMarket, strOrderNumber, strScripCode, strRequestExchange, strRequestSegment, strUserID, strRequestMessageType, pobjRecord)
+                            Me.UpdateAtBestOrderStreamGrid(GetOrdStrmAtBest(), strScripCode, strRequestSegment, strRequestExchange, strRequestMarket, strOrderNumber, GetNAValue(), strRequestMessageType, pobjRecord, GetNAValue())
 
                             ' Only trade confirmations update the scrip summary, open orders and
                             ' net position.
                             If (CDbl(strRequestMessageType) = StockConstants.TRADE_CONFIRMATION) Then
-                                Me.UpdateScripTradeSummary(strScripCode, strRequestSegment, strRequestExchange, e, GetNAValue())
+                                Me.UpdateScripTradeSummary(strScripCode, strRequestSegment, strRequestExchange, pobjRecord, GetNAValue())
                                 If (blnLoadAllOpenOrders) Then
-                                    Me.UpdateOpenOrdersGrid(e)
+                                    Me.UpdateOpenOrdersGrid(pobjRecord)
                                 End If
-                                Me.UpdateNetPositionGrid(e)
+                                Me.UpdateNetPositionGrid(pobjRecord)
                             End If
 
                         ElseIf (CDbl(strRequestMessageType) = StockConstants.TRADE_MODIFICATION_CONFIRMATION OrElse CDbl(strRequestMessageType) = StockConstants.TRADE_INTRADAY_TO_DELIVERY) Then
@@ -578,15 +578,15 @@ Partial Public Class frmMDI
                                 ' the trade grids only when that branch would not have treated it
                                 ' as an order update.
                                 If (strValidTillDate.Length <= 10 OrElse Not (CLng(strOrderNumber) > 0)) Then
-                                    Me.UpdateTradeStreamGrid(strUserID, strScripCode, strRequestExchange, strRequestSegment, strOrderNumber, e)
-                                    Me.UpdateAtBestOrderStreamGrid(GetTrdStrmAtBest(), strScripCode, strRequestSegment, strRequestExchange, strRequestMarket, strOrderNumber, strUserID, strRequestMessageType, e, GetNAValue())
+                                    Me.UpdateTradeStreamGrid(strUserID, strScripCode, strRequestExchange, strRequestSegment, strOrderNumber, pobjRecord)
+                                    Me.UpdateAtBestOrderStreamGrid(GetTrdStrmAtBest(), strScripCode, strRequestSegment, strRequestExchange, strRequestMarket, strOrderNumber, strUserID, strRequestMessageType, pobjRecord, GetNAValue())
                                 End If
                             Else
                                 If (strRequestExchange = Constants.General.EX_ZALVITRO_VALUE AndAlso strRequestMarket = Constants.General.MKT_SLB_VALUE) Then
-                                    Me.UpdateSLBTradeStreamGrid(strUserID, strScripCode, strRequestExchange, strRequestSegment, strOrderNumber, e)
+                                    Me.UpdateSLBTradeStreamGrid(strUserID, strScripCode, strRequestExchange, strRequestSegment, strOrderNumber, pobjRecord)
                                 Else
-                                    Me.UpdateTradeStreamGrid(strUserID, strScripCode, strRequestExchange, strRequestSegment, strOrderNumber, e)
-                                    Me.UpdateAtBestOrderStreamGrid(GetTrdStrmAtBest(), strScripCode, strRequestSegment, strRequestExchange, strRequestMarket, strOrderNumber, strUserID, strRequestMessageType, e, GetNAValue())
+                                    Me.UpdateTradeStreamGrid(strUserID, strScripCode, strRequestExchange, strRequestSegment, strOrderNumber, pobjRecord)
+                                    Me.UpdateAtBestOrderStreamGrid(GetTrdStrmAtBest(), strScripCode, strRequestSegment, strRequestExchange, strRequestMarket, strOrderNumber, strUserID, strRequestMessageType, pobjRecord, GetNAValue())
                                 End If
                             End If
 
@@ -595,7 +595,7 @@ Partial Public Class frmMDI
                         If (CheckEnableNumericCorrespondingID() AndAlso blnSendTradeStream) Then
 
                             ' Streaming Passing To Clients
-                            Dim tradeArrivedEventArgs As New MessageArrivedEventArgs(e.GetActualData().ToString())
+                            Dim tradeArrivedEventArgs As New MessageArrivedEventArgs(pobjRecord.GetActualData().ToString())
                             If (objStreamQueue IsNot Nothing) Then
                                 isMessageQueued = True
                                 objStreamQueue.Enqueue(tradeArrivedEventArgs)
@@ -607,11 +607,11 @@ Partial Public Class frmMDI
 
                     ' Every trade stream message that reaches this point is added to the
                     ' transaction grid, whatever its type.
-                    Me.UpdateTransactionConfirmGrid(e, strRequestMessageType)
+                    Me.UpdateTransactionConfirmGrid(pobjRecord, strRequestMessageType)
 
                     Dim strOrigMessageType As String = String.Empty
 
-                    strOrigMessageType = e.getField(0, 60).Trim()
+                    strOrigMessageType = pobjRecord.getField(0, 60).Trim()
 
                     If Not String.IsNullOrEmpty(strOrigMessageType) AndAlso strOrigMessageType.Equals(GetTwoLegRequestOrder()) Then
 
@@ -626,7 +626,7 @@ Partial Public Class frmMDI
             ' including unrecognised identifiers and messages arriving while unsubscribed.
             ' isMessageQueued prevents the same message from being sent twice.
             If (CheckStreamToClients() AndAlso blnSendOrderStream AndAlso Not isMessageQueued) Then
-                Dim messageArrivedEventArgs As New MessageArrivedEventArgs(e.GetActualData().ToString())
+                Dim messageArrivedEventArgs As New MessageArrivedEventArgs(pobjRecord.GetActualData().ToString())
                 If (objStreamQueue IsNot Nothing) Then
                     objStreamQueue.Enqueue(messageArrivedEventArgs)
                 End If

@@ -124,49 +124,49 @@ Partial Public Class BuySellFuturesControl
     ''' </summary>
     ''' <remarks></remarks>
     ''' 
-    Private Sub PopulateModifyWindow(ByVal e As DerivativesOrderEntry)
+    Private Sub PopulateModifyWindow(ByVal pobjDerivativesOrder As DerivativesOrderEntry)
 
         Array.Clear(m_strOrderBookDetails, 0, m_strOrderBookDetails.Length - 1)
 
-        If e IsNot Nothing Then
-            m_strOrderBookDetails(0) = e.BuySellIndicator
-            m_strOrderBookDetails(1) = e.Exchange
-            m_strOrderBookDetails(2) = e.Symbol
-            m_strOrderBookDetails(3) = e.InstrumentName
-            m_strOrderBookDetails(4) = e.ExpiryDate
-            m_strOrderBookDetails(5) = e.StrikePrice
-            m_strOrderBookDetails(6) = e.OptionType
-            m_strOrderBookDetails(7) = e.Volume
+        If pobjDerivativesOrder IsNot Nothing Then
+            m_strOrderBookDetails(0) = pobjDerivativesOrder.BuySellIndicator
+            m_strOrderBookDetails(1) = pobjDerivativesOrder.Exchange
+            m_strOrderBookDetails(2) = pobjDerivativesOrder.Symbol
+            m_strOrderBookDetails(3) = pobjDerivativesOrder.InstrumentName
+            m_strOrderBookDetails(4) = pobjDerivativesOrder.ExpiryDate
+            m_strOrderBookDetails(5) = pobjDerivativesOrder.StrikePrice
+            m_strOrderBookDetails(6) = pobjDerivativesOrder.OptionType
+            m_strOrderBookDetails(7) = pobjDerivativesOrder.Volume
             ' Slot 8 of the caption array is overwritten here with the order's good-till-cancel
             ' value. GetChangedItems compares this slot with the edited good-till-cancel flag,
             ' while slot 8 of the value array holds the date.
-            m_strOrderDetails(8) = e.GoodTillCancel
+            m_strOrderDetails(8) = pobjDerivativesOrder.GoodTillCancel
             ' Slot 8 of the value array holds the expiry picker's date, not a value from the
             ' order.
             m_strOrderBookDetails(8) = CStr(dtpExpiryDate.Value.Date)
-            m_strOrderBookDetails(9) = e.DisclosedVolume
+            m_strOrderBookDetails(9) = pobjDerivativesOrder.DisclosedVolume
 
             'Condition for FX Derivatives placing Market Order as price is not allowed for market orders.
-            If CStr(e.Price) = 0 Then
+            If CStr(pobjDerivativesOrder.Price) = 0 Then
                 m_strOrderBookDetails(10) = ""
             Else
-                m_strOrderBookDetails(10) = CStr(e.Price)
+                m_strOrderBookDetails(10) = CStr(pobjDerivativesOrder.Price)
             End If
 
 
-            m_strOrderBookDetails(11) = e.TriggerPrice
+            m_strOrderBookDetails(11) = pobjDerivativesOrder.TriggerPrice
             ' The sub-user comes from the combo, not from the order.
             m_strOrderBookDetails(12) = cmbSubUser.SubUserDetail
             ' Only order type codes 1, 2 and 8 get a caption. Any other code leaves slot 13 as
             ' cleared above.
-            If e.OrderType = 1 Then
+            If pobjDerivativesOrder.OrderType = 1 Then
                 m_strOrderBookDetails(13) = ORDER_TYPE_MARKET
-            ElseIf e.OrderType = 2 Then
+            ElseIf pobjDerivativesOrder.OrderType = 2 Then
                 m_strOrderBookDetails(13) = ORDER_TYPE_NCR
-            ElseIf e.OrderType = 8 Then
+            ElseIf pobjDerivativesOrder.OrderType = 8 Then
                 m_strOrderBookDetails(13) = ORDER_TYPE_OCO
             End If
-            m_strOrderBookDetails(14) = e.ClientType
+            m_strOrderBookDetails(14) = pobjDerivativesOrder.ClientType
 
 
         End If
@@ -207,33 +207,33 @@ Partial Public Class BuySellFuturesControl
     ''' <summary>
     ''' Returns the a List of changed items which is then used for changing values for a particular record in OE
     ''' </summary>
-    ''' <param name="e"></param>
+    ''' <param name="pobjChangedDetails"></param>
     ''' <returns>Array</returns>
     ''' <remarks></remarks>
-    Private Function GetChangedItems(ByVal e As ChangedOrderDetails) As Integer()
+    Private Function GetChangedItems(ByVal pobjChangedDetails As ChangedOrderDetails) As Integer()
 
         Dim objChangedValues As New ArrayList
 
         ' The values are trimmed before comparing, so "100 " and "100" count as unchanged.
-        If m_strOrderBookDetails(7).Trim <> e.Volume.Trim Then
+        If m_strOrderBookDetails(7).Trim <> pobjChangedDetails.Volume.Trim Then
             objChangedValues.Add(7)
         End If
 
-        If m_strOrderBookDetails(10).Trim <> e.Price.Trim Then
+        If m_strOrderBookDetails(10).Trim <> pobjChangedDetails.Price.Trim Then
             objChangedValues.Add(10)
         End If
 
-        If m_strOrderBookDetails(9).Trim <> e.DisclosedVolume.Trim Then
+        If m_strOrderBookDetails(9).Trim <> pobjChangedDetails.DisclosedVolume.Trim Then
             objChangedValues.Add(9)
         End If
 
-        If m_strOrderBookDetails(13).Trim.ToUpper <> e.OrderType.Trim.ToUpper OrElse m_strOrderBookDetails(13).Trim.ToUpper <> e.OrderType.Trim.ToUpper Then
+        If m_strOrderBookDetails(13).Trim.ToUpper <> pobjChangedDetails.OrderType.Trim.ToUpper OrElse m_strOrderBookDetails(13).Trim.ToUpper <> pobjChangedDetails.OrderType.Trim.ToUpper Then
             objChangedValues.Add(13)
         End If
 
         ' Trigger price counts as changed only while the trigger box is enabled.
         If txtTriggerPrice.Enabled = True Then
-            If m_strOrderBookDetails(11).Trim <> e.TriggerPrice.Trim Then
+            If m_strOrderBookDetails(11).Trim <> pobjChangedDetails.TriggerPrice.Trim Then
                 objChangedValues.Add(11)
             End If
         End If
@@ -241,7 +241,7 @@ Partial Public Class BuySellFuturesControl
         ' Slot 8 is flagged when either the good-till date or the good-till-cancel flag differs.
         ' The date test compares text, so GoodTillDate must use the same CStr date form as the one
         ' written into slot 8.
-        If m_strOrderBookDetails(8) <> e.GoodTillDate OrElse m_strOrderDetails(8) <> e.GoodTillCancel Then
+        If m_strOrderBookDetails(8) <> pobjChangedDetails.GoodTillDate OrElse m_strOrderDetails(8) <> pobjChangedDetails.GoodTillCancel Then
             objChangedValues.Add(8)
         End If
 

@@ -17,7 +17,7 @@ Public Class frmMaintainArbritrageMarketWatch
 
 #Region " ---- Structures"
 
-    Private Class bx
+    Private Class MarketWatchRow
         Public bxMarketWatchId As String = EMPTY_STRING
         Public bxUserID As String = EMPTY_STRING
         Public bxMarketWatchName As String = EMPTY_STRING
@@ -91,8 +91,8 @@ Public Class frmMaintainArbritrageMarketWatch
 
     End Class
 
-    Private Class bz
-        Implements IComparable(Of bz)
+    Private Class MarketWatchFieldRow
+        Implements IComparable(Of MarketWatchFieldRow)
 
         Public dblID As String = EMPTY_STRING
         Public intFieldId As String = PIPE_SEPERATOR
@@ -164,7 +164,7 @@ Public Class frmMaintainArbritrageMarketWatch
         ''' <summary>
         ''' Positions are compared as strings with String.CompareTo, so "10" orders before "9".
         ''' </summary>
-        Public Function CompareTo(ByVal other As bz) As Integer Implements System.IComparable(Of bz).CompareTo
+        Public Function CompareTo(ByVal other As MarketWatchFieldRow) As Integer Implements System.IComparable(Of MarketWatchFieldRow).CompareTo
             Return Me.intPosition.CompareTo(other.intPosition)
         End Function
 
@@ -281,13 +281,13 @@ Public Class frmMaintainArbritrageMarketWatch
     Private alstGrdTextBoxItems As New ArrayList
     Private alstGrdLabels As New ArrayList
     Private alstGrdHdrs As New ArrayList
-    Private objMarketWatch As bx
+    Private objMarketWatch As MarketWatchRow
     ''' <summary>
     ''' Keys are "leg_fieldId" built with cstrKeySeparator, e.g. "1_25" for field 25 on leg 1.
     ''' objSelectedFields below is keyed by formula id instead.
     ''' </summary>
-    Private objHash As New Dictionary(Of String, bz)
-    Private objSelectedFields As New Dictionary(Of Integer, bz)
+    Private objHash As New Dictionary(Of String, MarketWatchFieldRow)
+    Private objSelectedFields As New Dictionary(Of Integer, MarketWatchFieldRow)
     ''' <summary>
     ''' Formula columns checked since the last save, handed to the controller by FormValid.
     ''' </summary>
@@ -632,12 +632,12 @@ Public Class frmMaintainArbritrageMarketWatch
     End Sub
 
     Public Sub Save_PreEdit_MW_Parms(ByRef pintRecordPointer As Short)
-        objMarketWatch = New bx(objRecordHelper.getRecord(pintRecordPointer))
+        objMarketWatch = New MarketWatchRow(objRecordHelper.getRecord(pintRecordPointer))
     End Sub
 
     Public Sub Save_PreEdit_MWF_Parms(ByRef pintRecordPointer As Short)
-        Dim lobjBaseObject As bz
-        lobjBaseObject = New bz(objRecordHelper.getRecord(pintRecordPointer))
+        Dim lobjBaseObject As MarketWatchFieldRow
+        lobjBaseObject = New MarketWatchFieldRow(objRecordHelper.getRecord(pintRecordPointer))
         ' An empty IsPut marks a leg field, keyed by leg and field id; any other row is a formula
         ' column keyed by FormulaId. Dictionary.Add throws on a duplicate key, and that exception
         ' surfaces through the Catch in FillDataLocal.
@@ -848,7 +848,7 @@ Public Class frmMaintainArbritrageMarketWatch
                     objLvw.Items(intCheckedPosition).Checked = True
                     intCheckedPosition = intCheckedPosition + 1
                     If Not objHash.ContainsKey(strLegNo & cstrKeySeparator & strFieldId) Then
-                        objHash.Add(strLegNo & cstrKeySeparator & strFieldId, New bz(strFieldId, strLegNo, strFieldName) With {.intPosition = CStr(objHash.Count + 1)})
+                        objHash.Add(strLegNo & cstrKeySeparator & strFieldId, New MarketWatchFieldRow(strFieldId, strLegNo, strFieldName) With {.intPosition = CStr(objHash.Count + 1)})
                     End If
                 Else
                     objLvw.Items.Add(EMPTY_STRING)
@@ -926,7 +926,7 @@ Public Class frmMaintainArbritrageMarketWatch
                 ' A new watch gets a fresh row owned by the current user. An edit keeps the loaded
                 ' row, and only the name, leg count and Field4 change.
                 If objMarketWatch Is Nothing Then
-                    objMarketWatch = New bx(txtMWName.Text.Trim, txtNoOfLegs.Text.Trim, CStr(muserData.UserId))
+                    objMarketWatch = New MarketWatchRow(txtMWName.Text.Trim, txtNoOfLegs.Text.Trim, CStr(muserData.UserId))
                 Else
                     objMarketWatch.bxMarketWatchName = txtMWName.Text.Trim
                     objMarketWatch.bxNoOfLegs = txtNoOfLegs.Text.Trim
@@ -1035,7 +1035,7 @@ Public Class frmMaintainArbritrageMarketWatch
     ''' Values follow the AddMWFieldParamNames order for each entry. Nothing entries are skipped
     ''' here but still named there; GetSelectedFields returns none.
     ''' </summary>
-    Private Sub AddMWFieldParamValues(ByRef palstParamValues As ArrayList, ByRef pobjFields() As bz)
+    Private Sub AddMWFieldParamValues(ByRef palstParamValues As ArrayList, ByRef pobjFields() As MarketWatchFieldRow)
         For lintCounter As Short = 0 To CShort(pobjFields.Length - 1)
             If pobjFields(lintCounter) IsNot Nothing Then
                 palstParamValues.Add(pobjFields(lintCounter).intFieldId)
@@ -1060,9 +1060,9 @@ Public Class frmMaintainArbritrageMarketWatch
     ''' Returns formula columns first, then each leg's checked fields. Entries already saved keep
     ''' their row, and new ones get positions after the base taken below.
     ''' </summary>
-    Private Function GetSelectedFields() As bz()
-        Dim lobjNewFields As New List(Of bz)
-        Dim lobjExistingFields As New List(Of bz)
+    Private Function GetSelectedFields() As MarketWatchFieldRow()
+        Dim lobjNewFields As New List(Of MarketWatchFieldRow)
+        Dim lobjExistingFields As New List(Of MarketWatchFieldRow)
         Dim lobjLvw As ListView
         Dim lstrId, lstrName As String
         Dim lintLegs, lintLastPosition As Integer
@@ -1076,7 +1076,7 @@ Public Class frmMaintainArbritrageMarketWatch
                 lintLegs = CInt(lvwFormulaColumns.Items(lintCounter).SubItems(0).Text)
                 ' A formula is new unless objSelectedFields holds its id.
                 If Not objSelectedFields.ContainsKey(CInt(lstrId)) Then
-                    lobjNewFields.Add(New bz(lstrId, Nothing, lstrName))
+                    lobjNewFields.Add(New MarketWatchFieldRow(lstrId, Nothing, lstrName))
                 Else
                     lobjExistingFields.Add(objSelectedFields(CInt(lstrId)))
                 End If
@@ -1095,7 +1095,7 @@ Public Class frmMaintainArbritrageMarketWatch
                     ' Leg fields are matched on "leg_fieldId"; with lintLeg 1 and id 25 the key is
                     ' "1_25".
                     If Not objHash.ContainsKey(lintLeg.ToString & cstrKeySeparator & lstrId) Then
-                        lobjNewFields.Add(New bz(lstrId, CStr(CInt(lintLeg)), lstrName))
+                        lobjNewFields.Add(New MarketWatchFieldRow(lstrId, CStr(CInt(lintLeg)), lstrName))
                     Else
                         lobjExistingFields.Add(objHash(lintLeg.ToString & cstrKeySeparator & lstrId))
                     End If
@@ -1106,7 +1106,7 @@ Public Class frmMaintainArbritrageMarketWatch
         ' new fields get 5 and 6; with no existing fields they get 1 and 2.
         lobjExistingFields.Reverse()
         If lobjExistingFields.Count > 0 Then
-            For Each lobjField As bz In lobjExistingFields
+            For Each lobjField As MarketWatchFieldRow In lobjExistingFields
                 If IsNumeric(lobjField.intPosition) AndAlso CInt(lobjField.intPosition) > lintLastPosition Then
                     lintLastPosition = CInt(lobjField.intPosition)
                 End If
@@ -1182,7 +1182,7 @@ Public Class frmMaintainArbritrageMarketWatch
         Dim lalstParamValues As New ArrayList
         AddMWParamNames(lalstParamNames)
         AddMWParamValues(lalstParamValues)
-        Dim lobjFields() As bz
+        Dim lobjFields() As MarketWatchFieldRow
         Dim lstrURL As String
         ' Equals the number of entries GetSelectedFields returns, since both count one per checked
         ' item.
@@ -1624,7 +1624,7 @@ Public Class frmMaintainArbritrageMarketWatch
             For i = 0 To mobjMWController.MarketWatchSelectedFields.Count - 1
                 lobjMWF = mobjMWController.MarketWatchSelectedFields.Item(i)
                 If lobjMWF.FormulaID <> 0 Then
-                    objSelectedFields.Add(lobjMWF.FormulaID, New bz(lobjMWF))
+                    objSelectedFields.Add(lobjMWF.FormulaID, New MarketWatchFieldRow(lobjMWF))
                 End If
             Next
         End If

@@ -63,7 +63,7 @@ Public Class frmDownloadPaymentRelease
 
             ' These arrays are fields reused on every click; only slots 0 and 1 are set here.
             arrRelevantData(0) = BankId
-            arrRelevantDataTag(0) = CType(cboBank.SelectedItem, ap).getSelectedValue()
+            arrRelevantDataTag(0) = CType(cboBank.SelectedItem, CmbItemBank).getSelectedValue()
             arrRelevantData(1) = Constants.UserDPBean.DOWNLOAD_DATE
 
             If dtpDateTime.Checked Then
@@ -226,7 +226,7 @@ Public Class frmDownloadPaymentRelease
             ' default, need not match the server order.
             Dim enm As IDictionaryEnumerator = Banks.GetEnumerator
             While enm.MoveNext()
-                Me.cboBank.Items.Add(New ap(enm.Key, enm.Value))
+                Me.cboBank.Items.Add(New CmbItemBank(enm.Key, enm.Value))
             End While
 
             If Me.cboBank.Items.Count > 0 Then
@@ -238,7 +238,7 @@ Public Class frmDownloadPaymentRelease
     ''' <summary>
     ''' Pairs a bank id with its name; ToString returns the name so the combo displays it.
     ''' </summary>
-    Private Class ap
+    Private Class CmbItemBank
         Private mValue As String
         Private mDescription As String
 

@@ -234,7 +234,7 @@ Partial Class frmOrderSlicing
     Friend dicDataPoints As New Hashtable
 
     ''' <summary>A scrip's quote as the slices price from it: last trade, best buy and sell.</summary>
-    Friend Class dp
+    Friend Class DataPoint
         Public Exchange As Short
         Public Market As Short
         Public Token As Long

@@ -470,13 +470,13 @@ Partial Public Class frmOrderSlicing
 
         Dim dblReturnValue As Double
         Dim strValue As String = Constants.General.BLANK
-        Dim objDataPoint As dp
+        Dim objDataPoint As DataPoint
         '-------------------------------------------------------------------------------
         '---- Not using consolidated data point
         '-------------------------------------------------------------------------------
         objDataPoint = dicDataPoints(lngToken & Constants.General.UNDERSCORE & CStr(intExchangeId) & Constants.General.UNDERSCORE & CStr(intMarketId))
         If (objDataPoint Is Nothing OrElse objDataPoint.LastTradedTime = 0) Then
-            objDataPoint = New dp
+            objDataPoint = New DataPoint
             objDataPoint.Exchange = CShort(intExchangeId)
             objDataPoint.Market = CShort(intMarketId)
             objDataPoint.Token = lngToken
@@ -577,7 +577,7 @@ Partial Public Class frmOrderSlicing
     ''' </summary>
     Private Function GetTotalCountbasedonPercentage() As Long
         Dim lngReturnValue As Long
-        Dim objDataPoint As dp
+        Dim objDataPoint As DataPoint
         '---------------------------------------------------------------------------------
         '---- Consolidating from data point
         '---------------------------------------------------------------------------------

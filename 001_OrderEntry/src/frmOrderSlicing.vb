@@ -62,7 +62,7 @@ Partial Public Class frmOrderSlicing
 
     Private Declare Function SetFocus Lib "user32" (ByVal hWnd As System.IntPtr) As System.IntPtr
 
-    Private Sub OnCmbMarktSelected(e As Object, m As EventArgs)
+    Private Sub OnCmbMarktSelected(sender As Object, e As EventArgs)
         m_strMarket = cmbMarket.Text
         Dim lngMarketId As Integer = ApplicationStartup.objUtilityEMS.GetMarketId(m_strMarket)
 
@@ -112,15 +112,15 @@ Partial Public Class frmOrderSlicing
         Me.gbOrderDetail.Enabled = e
     End Sub
 
-    Private Sub OnCmbExchanged(e As Object, m As EventArgs)
+    Private Sub OnCmbExchanged(sender As Object, e As EventArgs)
         RefreshScriptDetail()
     End Sub
 
-    Private Sub OnCmbMarketSelected(e As Object, m As EventArgs)
+    Private Sub OnCmbMarketSelected(sender As Object, e As EventArgs)
         RefreshScriptDetail()
     End Sub
 
-    Private Sub OnCmbOrderRetentionStatus_SelectedIndexChanged(e As Object, m As EventArgs)
+    Private Sub OnCmbOrderRetentionStatus_SelectedIndexChanged(sender As Object, e As EventArgs)
         RefreshScriptDetail()
     End Sub
 
@@ -480,11 +480,11 @@ Partial Public Class frmOrderSlicing
         End If
     End Function
 
-    Private Sub OnCtrlClosing(e As Object, m As CancelEventArgs)
+    Private Sub OnCtrlClosing(sender As Object, e As CancelEventArgs)
         MyBase.Hide()
     End Sub
 
-    Private Sub OnCtrlLoad(e As Object, m As EventArgs)
+    Private Sub OnCtrlLoad(sender As Object, e As EventArgs)
         ' Exchanges are filled before markets, and index 0 is selected in each only after both
         ' combos are filled.
         ApplicationStartup.objUtilityEMS.FillExchangeCombo(Me.cmbExchange, False)
@@ -532,14 +532,14 @@ Partial Public Class frmOrderSlicing
 
     End Sub
 
-    Private Sub OnCmbExchangeChanged(e As Object, m As EventArgs)
+    Private Sub OnCmbExchangeChanged(sender As Object, e As EventArgs)
         ' The market combo is repopulated for the new exchange before both fill routines run.
         ApplicationStartup.objUtilityEMS.OnExchangesChanged(Me.cmbExchange, Me.cmbMarket, Nothing, True, Nothing, False)
         FillOnMarketSelect(Me.cmbMarket)
         FillOnExchangeChange(Me.cmbExchange)
     End Sub
 
-    Private Sub OnCmbTimePeriodSelected(e As Object, m As EventArgs)
+    Private Sub OnCmbTimePeriodSelected(sender As Object, e As EventArgs)
         If (cmbDuration.Text = CommonFunctions.CONSTANT_HOURS) Then
             Me.pnlStartTime.Visible = True
             Me.pnlEndTime.Visible = False
@@ -569,7 +569,7 @@ Partial Public Class frmOrderSlicing
         End If
     End Sub
 
-    Private Sub OnCmbOrderTypeSelected(e As Object, m As EventArgs)
+    Private Sub OnCmbOrderTypeSelected(sender As Object, e As EventArgs)
         ' Limit orders clear and lock the trigger price, and stop-loss unlocks it; any other type
         ' leaves the box as it is.
         If cmbOrderType.Text = Constants.General.ORDER_TYPE_LIMIT Then
@@ -589,7 +589,7 @@ Partial Public Class frmOrderSlicing
 
     End Sub
 
-    Private Sub OnBtnClearClick(e As Object, m As EventArgs)
+    Private Sub OnBtnClearClick(sender As Object, e As EventArgs)
         ResetMinAndTriggerPrice()
         Me.EnableCashPanel(True)
         Me.panelTradeCalendarLegend.Visible = False
@@ -597,7 +597,7 @@ Partial Public Class frmOrderSlicing
         lvwGridViewData.Clear()
     End Sub
 
-    Private Sub OnBtnStopClick(e As Object, m As EventArgs)
+    Private Sub OnBtnStopClick(sender As Object, e As EventArgs)
         Dim objDialogResult As CustomDialogResults
         objDialogResult = CommonDialog.MyMessage.Show("Do you want to stop Slicing?", "", "", CustomDialogButtons.YesNo, CustomDialogIcons.Exclamation)
         If (objDialogResult = CustomDialogResults.Yes) Then

@@ -30,11 +30,11 @@ Partial Public Class BuySellCashControl
     ''' arrows leave the value unchanged. Text that is not a number makes CInt throw, and the empty
     ''' catch leaves the box as it was.
     ''' </summary>
-    Private Sub UpDown_OnKeyDown(e As Object, m As KeyEventArgs)
+    Private Sub UpDown_OnKeyDown(sender As Object, e As KeyEventArgs)
         Dim text As TextBox
         Try
             Dim intBoardLotSize As Long = 0
-            text = DirectCast(e, TextBox)
+            text = DirectCast(sender, TextBox)
             If Not m_CashOrderEntry.SecurityInfo Is Nothing Then
                 intBoardLotSize = m_CashOrderEntry.SecurityInfo.BoardLotQuantity
             Else
@@ -46,14 +46,14 @@ Partial Public Class BuySellCashControl
 
             ' Down never goes below one lot. With a lot of 50, 120 becomes 70, then 20, then 20 -
             ' 50 = -30, which is reset to 50. A value equal to one lot is not reduced.
-            If (m.KeyCode = Keys.Down) Then
+            If (e.KeyCode = Keys.Down) Then
                 If Not CInt(text.Text) = intBoardLotSize Then
                     text.Text = (CInt(text.Text) - intBoardLotSize).ToString
                 End If
                 If CInt(text.Text) < 0 Then
                     text.Text = intBoardLotSize
                 End If
-            ElseIf (m.KeyCode = Keys.Up) Then
+            ElseIf (e.KeyCode = Keys.Up) Then
                 text.Text = (CInt(text.Text) + intBoardLotSize).ToString
             End If
         Catch ex As Exception
@@ -61,7 +61,7 @@ Partial Public Class BuySellCashControl
     End Sub
 #End Region
 
-    Private Sub Disclosed_Qty_KeyDown(e As Object, m As KeyEventArgs)
+    Private Sub Disclosed_Qty_KeyDown(sender As Object, e As KeyEventArgs)
         Dim intPercent As Double = 0
         Dim intQty As Integer = 0
         If txtQty.Text.Trim <> "" Then
@@ -96,7 +96,7 @@ Partial Public Class BuySellCashControl
             End If
         End If
         ' Key value 16 is Keys.ShiftKey.
-        If m.KeyValue = 16 Then
+        If e.KeyValue = 16 Then
             txtQty.SelectAll()
         End If
     End Sub
@@ -280,7 +280,7 @@ Partial Public Class BuySellCashControl
         txtQty.Text = pstrQuantity
     End Sub
 
-    Private Sub QuantityChange(e As Object, m As EventArgs)
+    Private Sub QuantityChange(sender As Object, e As EventArgs)
         ' Quantity is only broadcast to linked controls in Mode 3, the same mode that broadcasts
         ' the back office id.
         If m_CashOrderEntry.Mode = 3 Then

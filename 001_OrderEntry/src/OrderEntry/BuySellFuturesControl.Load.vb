@@ -24,7 +24,7 @@ Partial Public Class BuySellFuturesControl
     ''' fields, and the IOC parameter entry is adjusted last. Most branches only fill the trigger
     ''' price while it still holds NSE_PRICE, so values already in the field are kept.
     ''' </summary>
-    Private Sub BuySellFuturesControl_Load(e As Object, m As EventArgs)
+    Private Sub BuySellFuturesControl_Load(sender As Object, e As EventArgs)
 
         ' Double buffering reduces flicker while the many text and Enabled changes below repaint
         ' the control.

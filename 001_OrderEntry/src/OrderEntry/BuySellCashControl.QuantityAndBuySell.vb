@@ -95,8 +95,7 @@ Partial Public Class BuySellCashControl
                 txtDisclosedQty.Text = ""
             End If
         End If
-        ' Key value 16 is Keys.ShiftKey.
-        If e.KeyValue = 16 Then
+        If e.KeyValue = Keys.ShiftKey Then
             txtQty.SelectAll()
         End If
     End Sub

@@ -18,8 +18,7 @@ using SharedMemories = CommonFrontEnd.SharedMemories;
 
 namespace CommonFrontEnd.ViewModel.Order
 {
-    // The login session (MarketWatch.Shared.SessionData) read under another name.
-    using OrderEntry = MarketWatch.Shared.SessionData;
+    using SessionData = MarketWatch.Shared.SessionData;
     using Order = CommonFrontEnd.Common.Enumerations.Order;
     partial class OrderEntryVM : CommonFrontEnd.ViewModel.BaseViewModel
     {
@@ -137,7 +136,7 @@ namespace CommonFrontEnd.ViewModel.Order
                 // and call-auction checks are reset for the new segment.
                 if (value != null)
                 {
-                    if (!OrderEntry.GETInstance.IsBowAllowed)
+                    if (!SessionData.GETInstance.IsBowAllowed)
                         _isCallAuctChecked = false;
                     ResetPreOpenCallAuctionChecks(value);
                 }
@@ -259,7 +258,7 @@ namespace CommonFrontEnd.ViewModel.Order
 
                     // The segment refresh is skipped while the refresh button is driving the code
                     // change.
-                    if(!OrderEntry.GETInstance.IsRefreshClickButtobOnNOE)
+                    if(!SessionData.GETInstance.IsRefreshClickButtobOnNOE)
                     {
                         ScripSegmentChanges();
                     }

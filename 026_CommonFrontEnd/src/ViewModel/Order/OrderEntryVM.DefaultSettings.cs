@@ -16,8 +16,7 @@ using CommonFrontEnd.ViewModel;
 
 namespace CommonFrontEnd.ViewModel.Order
 {
-    // The login session (MarketWatch.Shared.SessionData) read under another name.
-    using UtilityHelper = MarketWatch.Shared.SessionData;
+    using SessionData = MarketWatch.Shared.SessionData;
     partial class OrderEntryVM : BaseViewModel
     {        
         #region "Local Functions"
@@ -84,7 +83,7 @@ namespace CommonFrontEnd.ViewModel.Order
 
                         // Order slicing is offered for non-BOW equity only on a ZALVITRO terminal. The
                         // margin is set only when slicing is shown.
-                        if (UtilityHelper.GETInstance.IsZalvitroTerminal)
+                        if (SessionData.GETInstance.IsZalvitroTerminal)
                         {
                             OrderSlicingVisibility = SharedFunctions.GetInstance.Visible();
                             OrderSlicingMargin = SharedFunctions.GetInstance.reltvSrcLtMargin();

@@ -7,7 +7,7 @@ using System.Windows;
 
 namespace CommonFrontEnd.ViewModel.Order
 {
-	using 쌐 = global::b.wn;
+	using wn = global::b.wn;
 
 	internal partial class OrderEntryVM : CommonFrontEnd.ViewModel.BaseViewModel
 	{
@@ -27,10 +27,10 @@ namespace CommonFrontEnd.ViewModel.Order
 					// whenever the flag clientIdLostFocusEnabled was set on entry.
 					clientTypeRefreshEnabled = false;
 
-					// When the selected client type equals the value from 쌐.싊쌑(), the typed ID is
+					// When the selected client type equals the value from wn.싊쌑(), the typed ID is
 					// not resolved, and both the client name and the error message keep their
 					// values.
-					if (clienttypeselected != 쌐.싊쌑())
+					if (clienttypeselected != wn.싊쌑())
 					{
 						if (ClientIDinputlst != null && ClientIDinputlst.Contains(ShortClientSelectedText))
 						{
@@ -95,7 +95,7 @@ namespace CommonFrontEnd.ViewModel.Order
 			{
 				// Exceptions are logged and swallowed, so a failed lookup leaves ClientName and
 				// clienttypeselected partly updated.
-				CommonFrontEnd.Common.ExceptionUtility.LogError(ex, -1, 쌐.슱());
+				CommonFrontEnd.Common.ExceptionUtility.LogError(ex, -1, wn.슱());
 			}
 		}
 
@@ -121,7 +121,7 @@ namespace CommonFrontEnd.ViewModel.Order
 		private void FetchRetTypeData()
 		{
 			RetType = new List<string>();
-			RetTypeSelected = CommonFrontEnd.ViewModel.MainWindowVM.parserOS.GetSetting(쌐.슻싃(), 쌐.슦쌜());
+			RetTypeSelected = CommonFrontEnd.ViewModel.MainWindowVM.parserOS.GetSetting(wn.슻싃(), wn.슦쌜());
 			// A missing setting falls back to EOD. A stored value outside the three added below is
 			// still kept as the selection.
 			if (RetTypeSelected == null) RetTypeSelected = CommonFrontEnd.Common.Enumerations.Order.RetType.EOD.ToString();
@@ -144,10 +144,10 @@ namespace CommonFrontEnd.ViewModel.Order
 			{
 				ClientIDinputlst = new List<string>();
 
-				var RequiredMode = CommonFrontEnd.ViewModel.MainWindowVM.parser.GetSetting(쌐.싧싲(), 쌐.싧싄());
+				var RequiredMode = CommonFrontEnd.ViewModel.MainWindowVM.parser.GetSetting(wn.싧싲(), wn.싧싄());
 				// The null test is redundant with the equality check but keeps the intent
 				// explicit.
-				if (RequiredMode != null && RequiredMode == 쌐.싧쌏()) //use Client profiling
+				if (RequiredMode != null && RequiredMode == wn.싧쌏()) //use Client profiling
 				{
 					if (CommonFrontEnd.ViewModel.Profiling.ClientProfilingVM.GetInstance.ObjClientCollection != null && CommonFrontEnd.ViewModel.Profiling.ClientProfilingVM.GetInstance.ObjClientCollection.Count > 0)
 						ClientIDinputlst = CommonFrontEnd.ViewModel.Profiling.ClientProfilingVM.GetInstance.ObjClientCollection.OrderBy(x => x.BOpenLongmaxqty).Select(x => x.ClientId).ToList();
@@ -161,14 +161,14 @@ namespace CommonFrontEnd.ViewModel.Order
 				//For BOW Client Clientlist
 				BOWClientIDinputlst = new List<string>();
 
-				// Only BOW master entries whose BOW field equals 쌐.쌢쌪() contribute IDs. The rest
+				// Only BOW master entries whose BOW field equals wn.쌢쌪() contribute IDs. The rest
 				// are dropped.
 				if (CommonFrontEnd.SharedMemories.MasterSharedMemory.objBOWClientMasterDictBase != null && CommonFrontEnd.SharedMemories.MasterSharedMemory.objBOWClientMasterDictBase.Count > 0)
-					BOWClientIDinputlst = CommonFrontEnd.SharedMemories.MasterSharedMemory.objBOWClientMasterDictBase.Where(x => x.Value.BOW == 쌐.쌢쌪()).Select(x => x.Value.ClientId).ToList();
+					BOWClientIDinputlst = CommonFrontEnd.SharedMemories.MasterSharedMemory.objBOWClientMasterDictBase.Where(x => x.Value.BOW == wn.쌢쌪()).Select(x => x.Value.ClientId).ToList();
 			}
 			catch (Exception ex)
 			{
-				CommonFrontEnd.Common.ExceptionUtility.LogError(ex, -1, 쌐.슱());
+				CommonFrontEnd.Common.ExceptionUtility.LogError(ex, -1, wn.슱());
 			}
 		}
 
@@ -226,19 +226,19 @@ namespace CommonFrontEnd.ViewModel.Order
 			// The parameter is trimmed and upper-cased before comparison, so case and padding do
 			// not matter. A value matching neither side still resets square-off and runs the two
 			// calls at the end. A null parameter throws here.
-			if (commandParam.ToString().Trim().ToUpper() == 쌐.싩싖())
+			if (commandParam.ToString().Trim().ToUpper() == wn.싩싖())
 			{
 				BuyChecked = true;              //for buy
 				SellChecked = false;            //for Sell
-				BuyVisible = 쌐.쌢싊();               //Make Buy order window visible
-				SellVisible = 쌐.쌢심();              //Make Sell order window hidden
-				WindowColour = 쌐.싪쌘();
+				BuyVisible = wn.쌢싊();               //Make Buy order window visible
+				SellVisible = wn.쌢심();              //Make Sell order window hidden
+				WindowColour = wn.싪쌘();
 				// BuySellInd must be set before the segment branch because DisplaySpreadLeg reads
 				// it.
 				BuySellInd = CommonFrontEnd.Common.Enumerations.Order.BuySellFlag.B.ToString();
 
 				//For deciding which window was formerly visited
-				CommonFrontEnd.ViewModel.OrderEntryViewModel.OrderValidations.GETInstance.lastSelectedWindow = 쌐.싩싖();
+				CommonFrontEnd.ViewModel.OrderEntryViewModel.OrderValidations.GETInstance.lastSelectedWindow = wn.싩싖();
 
 				//Fetching Order data back to the window
 				this.FetchOrderData();
@@ -248,53 +248,53 @@ namespace CommonFrontEnd.ViewModel.Order
 				//CRSubsReq
 				if (ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Equity.ToString())
 				{
-					HeaderTitle = CommonFrontEnd.Common.CommonFunctions.GetTraderLimit((int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Equity_Cash, CommonFrontEnd.SharedMemories.Limit.g_Limit[(int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Equity_Cash], 쌐.싉슸(), HeaderTitle, true);
+					HeaderTitle = CommonFrontEnd.Common.CommonFunctions.GetTraderLimit((int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Equity_Cash, CommonFrontEnd.SharedMemories.Limit.g_Limit[(int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Equity_Cash], wn.싉슸(), HeaderTitle, true);
 				}
 				else if (ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Derivative.ToString())
 				{
 					// The Equity_Der level is passed with the Equity_Cash limit entry. EGR below
 					// likewise uses the Commodity_Der entry.
-					HeaderTitle = CommonFrontEnd.Common.CommonFunctions.GetTraderLimit((int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Equity_Der, CommonFrontEnd.SharedMemories.Limit.g_Limit[(int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Equity_Cash], 쌐.싉슸(), HeaderTitle, true);
+					HeaderTitle = CommonFrontEnd.Common.CommonFunctions.GetTraderLimit((int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Equity_Der, CommonFrontEnd.SharedMemories.Limit.g_Limit[(int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Equity_Cash], wn.싉슸(), HeaderTitle, true);
 					// Spread-leg messages are set only for Derivative, Currency and Commodity.
 					// Other segments keep the previous ErrorMsg.
 					ErrorMsg = CommonFrontEnd.Common.CommonFunctions.DisplaySpreadLeg(ScripSelectedSegment, spreadLegScripCode, BuySellInd);
 				}
 				else if (ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Debt.ToString())
 				{
-					HeaderTitle = CommonFrontEnd.Common.CommonFunctions.GetTraderLimit((int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Equity_Cash, CommonFrontEnd.SharedMemories.Limit.g_Limit[(int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Equity_Cash], 쌐.싉슸(), HeaderTitle, true);
+					HeaderTitle = CommonFrontEnd.Common.CommonFunctions.GetTraderLimit((int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Equity_Cash, CommonFrontEnd.SharedMemories.Limit.g_Limit[(int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Equity_Cash], wn.싉슸(), HeaderTitle, true);
 				}
 				else if (ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Currency.ToString())
 				{
-					HeaderTitle = CommonFrontEnd.Common.CommonFunctions.GetTraderLimit((int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Currency_Der, CommonFrontEnd.SharedMemories.Limit.g_Limit[(int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Currency_Der], 쌐.싉슸(), HeaderTitle, true);
+					HeaderTitle = CommonFrontEnd.Common.CommonFunctions.GetTraderLimit((int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Currency_Der, CommonFrontEnd.SharedMemories.Limit.g_Limit[(int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Currency_Der], wn.싉슸(), HeaderTitle, true);
 					ErrorMsg = CommonFrontEnd.Common.CommonFunctions.DisplaySpreadLeg(ScripSelectedSegment, spreadLegScripCode, BuySellInd);
 				}
 				else if (ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Commodity.ToString())
 				{
-					HeaderTitle = CommonFrontEnd.Common.CommonFunctions.GetTraderLimit((int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Commodity_Der, CommonFrontEnd.SharedMemories.Limit.g_Limit[(int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Commodity_Der], 쌐.싉슸(), HeaderTitle, true);
+					HeaderTitle = CommonFrontEnd.Common.CommonFunctions.GetTraderLimit((int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Commodity_Der, CommonFrontEnd.SharedMemories.Limit.g_Limit[(int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Commodity_Der], wn.싉슸(), HeaderTitle, true);
 					ErrorMsg = CommonFrontEnd.Common.CommonFunctions.DisplaySpreadLeg(ScripSelectedSegment, spreadLegScripCode, BuySellInd);
 				}
 				else if (ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.EGR.ToString())
 				{
-					HeaderTitle = CommonFrontEnd.Common.CommonFunctions.GetTraderLimit((int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.EGR, CommonFrontEnd.SharedMemories.Limit.g_Limit[(int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Commodity_Der], 쌐.싉슸(), HeaderTitle, true);
+					HeaderTitle = CommonFrontEnd.Common.CommonFunctions.GetTraderLimit((int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.EGR, CommonFrontEnd.SharedMemories.Limit.g_Limit[(int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Commodity_Der], wn.싉슸(), HeaderTitle, true);
 				}
 				//CRNSE ZALVITRO Trade Req
 				else if (ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.NEquity.ToString())
 				{
 					// NEquity takes a fixed header rather than a trader limit.
-					HeaderTitle = 쌐.쌉싃();
+					HeaderTitle = wn.쌉싃();
 				}
 			}
-			else if (commandParam.ToString().Trim().ToUpper() == 쌐.슮싿())
+			else if (commandParam.ToString().Trim().ToUpper() == wn.슮싿())
 			{
 				SellChecked = true;             // for sell
 				BuyChecked = false;             // for buy
-				SellVisible = 쌐.쌢싊();              // Make Sell order window visible
-				BuyVisible = 쌐.쌢심();               // Make Buy order window hidden
-				WindowColour = 쌐.싪슧();         //For Sell Order window's colour
+				SellVisible = wn.쌢싊();              // Make Sell order window visible
+				BuyVisible = wn.쌢심();               // Make Buy order window hidden
+				WindowColour = wn.싪슧();         //For Sell Order window's colour
 				BuySellInd = CommonFrontEnd.Common.Enumerations.Order.BuySellFlag.S.ToString();
 
 				//For deciding which window was formerly visited
-				CommonFrontEnd.ViewModel.OrderEntryViewModel.OrderValidations.GETInstance.lastSelectedWindow = 쌐.슮싿();
+				CommonFrontEnd.ViewModel.OrderEntryViewModel.OrderValidations.GETInstance.lastSelectedWindow = wn.슮싿();
 
 				//Fetching Order data back to the window
 				this.FetchOrderData();
@@ -304,35 +304,35 @@ namespace CommonFrontEnd.ViewModel.Order
 				//CRSubsReq
 				if (ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Equity.ToString())
 				{
-					HeaderTitle = CommonFrontEnd.Common.CommonFunctions.GetTraderLimit((int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Equity_Cash, CommonFrontEnd.SharedMemories.Limit.g_Limit[(int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Equity_Cash], 쌐.싉슸(), HeaderTitle, true);
+					HeaderTitle = CommonFrontEnd.Common.CommonFunctions.GetTraderLimit((int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Equity_Cash, CommonFrontEnd.SharedMemories.Limit.g_Limit[(int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Equity_Cash], wn.싉슸(), HeaderTitle, true);
 				}
 				else if (ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Derivative.ToString())
 				{
-					HeaderTitle = CommonFrontEnd.Common.CommonFunctions.GetTraderLimit((int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Equity_Der, CommonFrontEnd.SharedMemories.Limit.g_Limit[(int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Equity_Cash], 쌐.싉슸(), HeaderTitle, true);
+					HeaderTitle = CommonFrontEnd.Common.CommonFunctions.GetTraderLimit((int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Equity_Der, CommonFrontEnd.SharedMemories.Limit.g_Limit[(int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Equity_Cash], wn.싉슸(), HeaderTitle, true);
 					ErrorMsg = CommonFrontEnd.Common.CommonFunctions.DisplaySpreadLeg(ScripSelectedSegment, spreadLegScripCode, BuySellInd);
 				}
 				else if (ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Debt.ToString())
 				{
-					HeaderTitle = CommonFrontEnd.Common.CommonFunctions.GetTraderLimit((int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Equity_Cash, CommonFrontEnd.SharedMemories.Limit.g_Limit[(int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Equity_Cash], 쌐.싉슸(), HeaderTitle, true);
+					HeaderTitle = CommonFrontEnd.Common.CommonFunctions.GetTraderLimit((int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Equity_Cash, CommonFrontEnd.SharedMemories.Limit.g_Limit[(int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Equity_Cash], wn.싉슸(), HeaderTitle, true);
 				}
 				else if (ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Currency.ToString())
 				{
-					HeaderTitle = CommonFrontEnd.Common.CommonFunctions.GetTraderLimit((int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Currency_Der, CommonFrontEnd.SharedMemories.Limit.g_Limit[(int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Currency_Der], 쌐.싉슸(), HeaderTitle, true);
+					HeaderTitle = CommonFrontEnd.Common.CommonFunctions.GetTraderLimit((int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Currency_Der, CommonFrontEnd.SharedMemories.Limit.g_Limit[(int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Currency_Der], wn.싉슸(), HeaderTitle, true);
 					ErrorMsg = CommonFrontEnd.Common.CommonFunctions.DisplaySpreadLeg(ScripSelectedSegment, spreadLegScripCode, BuySellInd);
 				}
 				else if (ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Commodity.ToString())
 				{
-					HeaderTitle = CommonFrontEnd.Common.CommonFunctions.GetTraderLimit((int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Commodity_Der, CommonFrontEnd.SharedMemories.Limit.g_Limit[(int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Commodity_Der], 쌐.싉슸(), HeaderTitle, true);
+					HeaderTitle = CommonFrontEnd.Common.CommonFunctions.GetTraderLimit((int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Commodity_Der, CommonFrontEnd.SharedMemories.Limit.g_Limit[(int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Commodity_Der], wn.싉슸(), HeaderTitle, true);
 					ErrorMsg = CommonFrontEnd.Common.CommonFunctions.DisplaySpreadLeg(ScripSelectedSegment, spreadLegScripCode, BuySellInd);
 				}
 				else if (ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.EGR.ToString())
 				{
-					HeaderTitle = CommonFrontEnd.Common.CommonFunctions.GetTraderLimit((int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.EGR, CommonFrontEnd.SharedMemories.Limit.g_Limit[(int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Commodity_Der], 쌐.싉슸(), HeaderTitle, true);
+					HeaderTitle = CommonFrontEnd.Common.CommonFunctions.GetTraderLimit((int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.EGR, CommonFrontEnd.SharedMemories.Limit.g_Limit[(int)CommonFrontEnd.Common.Enumerations.Limit.limitLev.Commodity_Der], wn.싉슸(), HeaderTitle, true);
 				}
 				//CRNSE ZALVITRO Trade Req
 				else if (ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.NEquity.ToString())
 				{
-					HeaderTitle = 쌐.쌉싃();
+					HeaderTitle = wn.쌉싃();
 				}
 			}
 			// Runs for both sides and for an unmatched parameter. It has no body here.

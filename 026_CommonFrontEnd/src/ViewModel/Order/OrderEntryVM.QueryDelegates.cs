@@ -447,7 +447,7 @@ namespace CommonFrontEnd.ViewModel.Order
 
             public static Func<ZALVITROCommodityMasterBaseCO, ZALVITROCommodityMasterBaseCO> 싟싗쌖;
 
-            internal void 슥(object state)
+            internal void HideNormalOrderEntryCallback(object state)
             {
                 // Forwards the posted state object to OrderEntryVM.HideNormalOrderEntry unchanged. The static method on the
                 // outer class does the work, and this instance method only gives it a
@@ -455,7 +455,7 @@ namespace CommonFrontEnd.ViewModel.Order
                 OrderEntryVM.HideNormalOrderEntry(state);
             }
 
-            internal bool 슥(KeyValuePair<long, BowClientProfilingModel> entry)
+            internal bool HasExpectedStatus3(KeyValuePair<long, BowClientProfilingModel> entry)
             {
                 // Keeps a login only when its Status equals the value returned by wn.싧쌏(). Equals
                 // is called on Status itself, so a profile whose Value or Status is null throws
@@ -469,12 +469,12 @@ namespace CommonFrontEnd.ViewModel.Order
             /// Projects a profile to its LoginId. Nothing here removes null or duplicate ids, so a
             /// caller building a list or lookup from the result must handle both.
             /// </summary>
-            internal string 싟(KeyValuePair<long, BowClientProfilingModel> entry)
+            internal string GetLoginId3(KeyValuePair<long, BowClientProfilingModel> entry)
             {
                 return entry.Value.LoginId;
             }
 
-            internal void 싟(object state)
+            internal void FindOrderEntryWindow1(object state)
             {
                 // Application.Current.Windows may only be read on the UI thread, so this runs as a
                 // SendOrPostCallback posted to the dispatcher's context rather than on the
@@ -485,7 +485,7 @@ namespace CommonFrontEnd.ViewModel.Order
                 OrderEntryVM.orderEntryWindow = Application.Current.Windows.OfType<NormalOrderEntry>().FirstOrDefault();
             }
 
-            internal void 신(object state)
+            internal void FindOrderEntryWindow2(object state)
             {
                 // Same lookup as the other callback, under a second name. Both overwrite OrderEntryVM.orderEntryWindow with
                 // whatever window is open when the callback runs, so the last callback to run
@@ -493,7 +493,7 @@ namespace CommonFrontEnd.ViewModel.Order
                 OrderEntryVM.orderEntryWindow = Application.Current.Windows.OfType<NormalOrderEntry>().FirstOrDefault();
             }
 
-            internal bool 신(KeyValuePair<long, BowClientProfilingModel> entry)
+            internal bool HasExpectedStatus4(KeyValuePair<long, BowClientProfilingModel> entry)
             {
                 // Same predicate as the one above, with the same null precondition on Value and
                 // Status. Keep the two in step if the status rule changes, or the two call paths
@@ -505,7 +505,7 @@ namespace CommonFrontEnd.ViewModel.Order
             /// Same projection as the other LoginId selector. The result has the same null and
             /// duplicate caveats.
             /// </summary>
-            internal string 쌋(KeyValuePair<long, BowClientProfilingModel> entry)
+            internal string GetLoginId4(KeyValuePair<long, BowClientProfilingModel> entry)
             {
                 return entry.Value.LoginId;
             }
@@ -514,7 +514,7 @@ namespace CommonFrontEnd.ViewModel.Order
             /// Projects a client profile to its ShortClientId. A null client throws, and a null or
             /// empty code passes through unchanged.
             /// </summary>
-            internal string 슥(ClientProfilingModel client)
+            internal string GetShortClientId3(ClientProfilingModel client)
             {
                 return client.ShortClientId;
             }
@@ -523,7 +523,7 @@ namespace CommonFrontEnd.ViewModel.Order
             /// Same selector as the one above, under a separate name so that a different query can
             /// hold its own delegate.
             /// </summary>
-            internal string 싟(ClientProfilingModel client)
+            internal string GetShortClientId4(ClientProfilingModel client)
             {
                 return client.ShortClientId;
             }
@@ -532,7 +532,7 @@ namespace CommonFrontEnd.ViewModel.Order
             /// Projects a shared-memory client master entry to its ShortClientId. The dictionary
             /// key is ignored, so two keys holding the same short code produce duplicate values.
             /// </summary>
-            internal string 슥(KeyValuePair<string, MasterSharedMemory.ClientMaster> entry)
+            internal string GetShortClientId5(KeyValuePair<string, MasterSharedMemory.ClientMaster> entry)
             {
                 return entry.Value.ShortClientId;
             }
@@ -541,7 +541,7 @@ namespace CommonFrontEnd.ViewModel.Order
             /// Same projection as the one above. Results still need de-duplication if they feed a
             /// unique list.
             /// </summary>
-            internal string 싟(KeyValuePair<string, MasterSharedMemory.ClientMaster> entry)
+            internal string GetShortClientId6(KeyValuePair<string, MasterSharedMemory.ClientMaster> entry)
             {
                 return entry.Value.ShortClientId;
             }
@@ -553,7 +553,7 @@ namespace CommonFrontEnd.ViewModel.Order
             /// a nearby value, so a price such as 101.15 divided by 0.05 may not land exactly on
             /// 2023.
             /// </summary>
-            internal double 슥(KeyValuePair<long, NseEquityBase> entry)
+            internal double GetTickSize(KeyValuePair<long, NseEquityBase> entry)
             {
                 return entry.Value.TickSize;
             }
@@ -562,7 +562,7 @@ namespace CommonFrontEnd.ViewModel.Order
             /// Identity projection that returns the value of a broadcast scrip entry and drops its
             /// integer key. Values stay in dictionary enumeration order, not key order.
             /// </summary>
-            internal BroadcastReceiver.ScripDetails 슥(KeyValuePair<int, BroadcastReceiver.ScripDetails> entry)
+            internal BroadcastReceiver.ScripDetails SelectScripDetails14(KeyValuePair<int, BroadcastReceiver.ScripDetails> entry)
             {
                 return entry.Value;
             }
@@ -571,7 +571,7 @@ namespace CommonFrontEnd.ViewModel.Order
             /// Same identity projection as the one above, kept as a separate method for another
             /// query.
             /// </summary>
-            internal BroadcastReceiver.ScripDetails 싟(KeyValuePair<int, BroadcastReceiver.ScripDetails> entry)
+            internal BroadcastReceiver.ScripDetails SelectScripDetails15(KeyValuePair<int, BroadcastReceiver.ScripDetails> entry)
             {
                 return entry.Value;
             }
@@ -579,7 +579,7 @@ namespace CommonFrontEnd.ViewModel.Order
             /// <summary>
             /// Same identity projection, with the same ordering caveat as the ones above.
             /// </summary>
-            internal BroadcastReceiver.ScripDetails 신(KeyValuePair<int, BroadcastReceiver.ScripDetails> entry)
+            internal BroadcastReceiver.ScripDetails SelectScripDetails16(KeyValuePair<int, BroadcastReceiver.ScripDetails> entry)
             {
                 return entry.Value;
             }

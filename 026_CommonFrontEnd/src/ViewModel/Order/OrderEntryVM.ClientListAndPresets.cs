@@ -553,8 +553,7 @@ namespace CommonFrontEnd.ViewModel.Order
         public bool IsNumber(string text)
         {
             int result = 0;
-            bool valid = Int32.TryParse(text, out result);
-            return valid;
+            return Int32.TryParse(text, out result);
         }
         /// <summary>
         /// This is the timer callback that ends a typing burst. It stops the timer, so the next

@@ -587,12 +587,12 @@ namespace CommonFrontEnd.ViewModel.Order
             orderEntryWindow?.쌇쌋?.Focus();
             if (ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Equity.ToString() || ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Debt.ToString() || ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.EGR.ToString() || ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.NEquity.ToString())
             {
-                code = Convert.ToInt64(ScripSelectedCode);
+                code = ScripSelectedCode;
             }
 
             else if (ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Derivative.ToString() || ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Currency.ToString() || ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Commodity.ToString())
             {
-                code = Convert.ToInt64(ScripCodeSelected);
+                code = ScripCodeSelected;
             }
 
             // A zero or negative code never reaches validation or the best-price request.

@@ -41,10 +41,10 @@ namespace CommonFrontEnd.ViewModel.Order
 
                             // FirstOrDefault yields 0 when no master row matches the code, so an
                             // unknown scrip shows a lot of 0 rather than failing.
-                            MarketLot = objMastertxtDictBaseZALVITRO.Where(i => i.Value.ScripCode == Convert.ToInt64(ScripSelectedCode)).Select(i => i.Value.MarketLot).FirstOrDefault();
+                            MarketLot = objMastertxtDictBaseZALVITRO.Where(i => i.Value.ScripCode == ScripSelectedCode).Select(i => i.Value.MarketLot).FirstOrDefault();
                             DisplayMarketLot = MarketLot;
 
-                            string tempTickSizeZALVITRO = Convert.ToString(objMastertxtDictBaseZALVITRO.Where(i => i.Value.ScripCode == Convert.ToInt64(ScripSelectedCode)).Select(i => i.Value.TickSize).FirstOrDefault());
+                            string tempTickSizeZALVITRO = Convert.ToString(objMastertxtDictBaseZALVITRO.Where(i => i.Value.ScripCode == ScripSelectedCode).Select(i => i.Value.TickSize).FirstOrDefault());
 
                             // Tick sizes are stored as whole numbers scaled by the scrip's
                             // precision. For example, a stored tick of 5 with precision 2 shows as
@@ -61,13 +61,13 @@ namespace CommonFrontEnd.ViewModel.Order
 
                             Series = EquitySeries;
 
-                            long tempFaceValue = objMastertxtDictBaseZALVITRO.Where(i => i.Value.ScripCode == Convert.ToInt64(ScripSelectedCode)).Select(i => i.Value.FaceValue).FirstOrDefault();
+                            long tempFaceValue = objMastertxtDictBaseZALVITRO.Where(i => i.Value.ScripCode == ScripSelectedCode).Select(i => i.Value.FaceValue).FirstOrDefault();
                             // Face value is held in hundredths. For example, a stored 1000 becomes
                             // 10.00.
                             decimal dfaceValue = Convert.ToDecimal(tempFaceValue / (Math.Pow(10, 2)));
                             FaceValue = string.Format(double2_N2, dfaceValue);
 
-                            string tempEQSM = Convert.ToString(objMastertxtDictBaseZALVITRO.Where(i => i.Value.ScripCode == Convert.ToInt64(ScripSelectedCode)).Select(i => i.Value.SettlementType).FirstOrDefault());
+                            string tempEQSM = Convert.ToString(objMastertxtDictBaseZALVITRO.Where(i => i.Value.ScripCode == ScripSelectedCode).Select(i => i.Value.SettlementType).FirstOrDefault());
 
                             // The prefix is added only when a settlement type exists, so a scrip
                             // without one shows an empty box instead of a bare prefix.
@@ -83,8 +83,8 @@ namespace CommonFrontEnd.ViewModel.Order
                             // A GSM value of 100 is shown as blank, and any other value is shown
                             // as its number. A scrip with no master row gives 0 here, so it shows
                             // "0".
-                            Gsm = objMastertxtDictBaseZALVITRO.Where(i => i.Value.ScripCode == Convert.ToInt64(ScripSelectedCode)).Select(i => Convert.ToInt32(i.Value.GSM)).FirstOrDefault() != 100
-                                ? objMastertxtDictBaseZALVITRO.Where(i => i.Value.ScripCode == Convert.ToInt64(ScripSelectedCode)).Select(i => Convert.ToInt32(i.Value.GSM)).FirstOrDefault().ToString()
+                            Gsm = objMastertxtDictBaseZALVITRO.Where(i => i.Value.ScripCode == ScripSelectedCode).Select(i => i.Value.GSM).FirstOrDefault() != 100
+                                ? objMastertxtDictBaseZALVITRO.Where(i => i.Value.ScripCode == ScripSelectedCode).Select(i => i.Value.GSM).FirstOrDefault().ToString()
                                 : string.Empty;
                             #endregion
 
@@ -132,12 +132,12 @@ namespace CommonFrontEnd.ViewModel.Order
 
                             // For derivatives the lot comes from the quantity multiplier,
                             // converted to int.
-                            MarketLot = objMasterDerivativeDictBaseZALVITRO.Where(i => i.Value.ScripCode == Convert.ToInt64(ScripSelectedCode)).Select(i => Convert.ToInt32(i.Value.QuantityMultiplier)).FirstOrDefault();
+                            MarketLot = objMasterDerivativeDictBaseZALVITRO.Where(i => i.Value.ScripCode == ScripSelectedCode).Select(i => i.Value.QuantityMultiplier).FirstOrDefault();
                             DisplayMarketLot = MarketLot;
 
                             // The tick size is cast to int before scaling, so any fractional part
                             // in the stored value is dropped before dividing by 10^precision.
-                            string tempTickSizeZALVITRO = objMasterDerivativeDictBaseZALVITRO.Where(i => i.Value.ScripCode == Convert.ToInt64(ScripSelectedCode)).Select(i => Convert.ToInt32(i.Value.TickSize)).FirstOrDefault().ToString();
+                            string tempTickSizeZALVITRO = objMasterDerivativeDictBaseZALVITRO.Where(i => i.Value.ScripCode == ScripSelectedCode).Select(i => i.Value.TickSize).FirstOrDefault().ToString();
 
                             if (DecimalPoint == 4)
                                 TickSize = string.Format(double6_N2, Convert.ToDouble(tempTickSizeZALVITRO) / Math.Pow(10, DecimalPoint));
@@ -164,10 +164,10 @@ namespace CommonFrontEnd.ViewModel.Order
 
                             // The multiplier passes through long and then int. A value outside the
                             // int range throws OverflowException, which the outer catch logs.
-                            MarketLot = Convert.ToInt32(objMasterCurrencyDictBaseZALVITRO.Where(i => i.Value.ScripCode == Convert.ToInt64(ScripSelectedCode)).Select(i => Convert.ToInt64(i.Value.QuantityMultiplier)).FirstOrDefault());
+                            MarketLot = Convert.ToInt32(objMasterCurrencyDictBaseZALVITRO.Where(i => i.Value.ScripCode == ScripSelectedCode).Select(i => i.Value.QuantityMultiplier).FirstOrDefault());
                             DisplayMarketLot = MarketLot;
 
-                            string tempTickSizeZALVITRO = objMasterCurrencyDictBaseZALVITRO.Where(i => i.Value.ScripCode == Convert.ToInt64(ScripSelectedCode)).Select(i => Convert.ToInt32(i.Value.TickSize)).FirstOrDefault().ToString();
+                            string tempTickSizeZALVITRO = objMasterCurrencyDictBaseZALVITRO.Where(i => i.Value.ScripCode == ScripSelectedCode).Select(i => i.Value.TickSize).FirstOrDefault().ToString();
 
                             if (DecimalPoint == 4)
                                 TickSize = string.Format(double6_N2, Convert.ToDouble(tempTickSizeZALVITRO) / Math.Pow(10, DecimalPoint));
@@ -191,14 +191,14 @@ namespace CommonFrontEnd.ViewModel.Order
                             #region Basic
                             DecimalPoint = objScripMasterDictAll[Convert.ToInt32(ScripCodeSelected)].Precision;
 
-                            MarketLot = Convert.ToInt32(objMasterCommodityDictBaseZALVITRO.Where(i => i.Value.ScripCode == Convert.ToInt64(ScripSelectedCode)).Select(i => Convert.ToInt32(i.Value.QuantityMultiplier)).FirstOrDefault());
+                            MarketLot = objMasterCommodityDictBaseZALVITRO.Where(i => i.Value.ScripCode == ScripSelectedCode).Select(i => i.Value.QuantityMultiplier).FirstOrDefault();
 
                             // The displayed lot is read through the indexer. If the key is missing
                             // this throws, unlike the FirstOrDefault query above, and the
                             // remaining commodity fields are skipped.
                             DisplayMarketLot = objMasterCommodityDictBaseZALVITRO[ScripCodeSelected].QuantityMultiplier;
 
-                            string tempTickSizeZALVITRO = objMasterCommodityDictBaseZALVITRO.Where(i => i.Value.ScripCode == Convert.ToInt64(ScripSelectedCode)).Select(i => Convert.ToInt32(i.Value.TickSize)).FirstOrDefault().ToString();
+                            string tempTickSizeZALVITRO = objMasterCommodityDictBaseZALVITRO.Where(i => i.Value.ScripCode == ScripSelectedCode).Select(i => i.Value.TickSize).FirstOrDefault().ToString();
 
                             if (DecimalPoint == 4)
                                 TickSize = string.Format(double6_N2, Convert.ToDouble(tempTickSizeZALVITRO) / Math.Pow(10, DecimalPoint));
@@ -230,10 +230,10 @@ namespace CommonFrontEnd.ViewModel.Order
                             // integer as in the equity branch.
                             DecimalPoint = Convert.ToInt32(objScripMasterDictAll[Convert.ToInt32(ScripSelectedCode)].Precision);
 
-                            MarketLot = objMastertxtDictBaseZALVITRO.Where(i => i.Value.ScripCode == Convert.ToInt64(ScripSelectedCode)).Select(i => i.Value.MarketLot).FirstOrDefault();
+                            MarketLot = objMastertxtDictBaseZALVITRO.Where(i => i.Value.ScripCode == ScripSelectedCode).Select(i => i.Value.MarketLot).FirstOrDefault();
                             DisplayMarketLot = MarketLot;
 
-                            string tempTickSizeZALVITRO = Convert.ToString(objMastertxtDictBaseZALVITRO.Where(i => i.Value.ScripCode == Convert.ToInt64(ScripSelectedCode)).Select(i => i.Value.TickSize).FirstOrDefault());
+                            string tempTickSizeZALVITRO = Convert.ToString(objMastertxtDictBaseZALVITRO.Where(i => i.Value.ScripCode == ScripSelectedCode).Select(i => i.Value.TickSize).FirstOrDefault());
 
                             if (DecimalPoint == 4)
                                 TickSize = string.Format(double6_N2, Convert.ToDouble(tempTickSizeZALVITRO) / Math.Pow(10, DecimalPoint));
@@ -244,11 +244,11 @@ namespace CommonFrontEnd.ViewModel.Order
 
                             Series = EquitySeries;
 
-                            long tempFaceValue = objMastertxtDictBaseZALVITRO.Where(i => i.Value.ScripCode == Convert.ToInt64(ScripSelectedCode)).Select(i => i.Value.FaceValue).FirstOrDefault();
+                            long tempFaceValue = objMastertxtDictBaseZALVITRO.Where(i => i.Value.ScripCode == ScripSelectedCode).Select(i => i.Value.FaceValue).FirstOrDefault();
                             decimal dfaceValue = Convert.ToDecimal(tempFaceValue / (Math.Pow(10, 2)));
                             FaceValue = string.Format(double2_N2, dfaceValue);
 
-                            string tempDBSM = Convert.ToString(objMastertxtDictBaseZALVITRO.Where(i => i.Value.ScripCode == Convert.ToInt64(ScripSelectedCode)).Select(i => i.Value.SettlementType).FirstOrDefault());
+                            string tempDBSM = Convert.ToString(objMastertxtDictBaseZALVITRO.Where(i => i.Value.ScripCode == ScripSelectedCode).Select(i => i.Value.SettlementType).FirstOrDefault());
 
                             if (!string.IsNullOrEmpty(tempDBSM))
                             {
@@ -259,8 +259,8 @@ namespace CommonFrontEnd.ViewModel.Order
                                 TxtboxDebtSettlementType = tempDBSM;
                             }
 
-                            Gsm = objMastertxtDictBaseZALVITRO.Where(i => i.Value.ScripCode == Convert.ToInt64(ScripSelectedCode)).Select(i => Convert.ToInt32(i.Value.GSM)).FirstOrDefault() != 100
-                                ? objMastertxtDictBaseZALVITRO.Where(i => i.Value.ScripCode == Convert.ToInt64(ScripSelectedCode)).Select(i => Convert.ToInt32(i.Value.GSM)).FirstOrDefault().ToString()
+                            Gsm = objMastertxtDictBaseZALVITRO.Where(i => i.Value.ScripCode == ScripSelectedCode).Select(i => i.Value.GSM).FirstOrDefault() != 100
+                                ? objMastertxtDictBaseZALVITRO.Where(i => i.Value.ScripCode == ScripSelectedCode).Select(i => i.Value.GSM).FirstOrDefault().ToString()
                                 : string.Empty;
                             #endregion
 
@@ -300,13 +300,13 @@ namespace CommonFrontEnd.ViewModel.Order
 
                             DecimalPoint = objScripMasterDictAll[Convert.ToInt32(ScripSelectedCode)].Precision;
 
-                            MarketLot = objEGRMasterDictBaseZALVITRO.Where(i => i.Value.ScripCode == Convert.ToInt64(ScripSelectedCode)).Select(i => i.Value.MarketLot).FirstOrDefault();
+                            MarketLot = objEGRMasterDictBaseZALVITRO.Where(i => i.Value.ScripCode == ScripSelectedCode).Select(i => i.Value.MarketLot).FirstOrDefault();
                             // The displayed lot uses the indexer keyed by ScripSelectedCode. A
                             // missing key throws to the outer catch, while MarketLot above would
                             // have fallen back to 0.
                             DisplayMarketLot = objEGRMasterDictBaseZALVITRO[ScripSelectedCode].MarketLot;
 
-                            string tempTickSizeZALVITRO = Convert.ToString(objEGRMasterDictBaseZALVITRO.Where(i => i.Value.ScripCode == Convert.ToInt64(ScripSelectedCode)).Select(i => i.Value.TickSize).FirstOrDefault());
+                            string tempTickSizeZALVITRO = Convert.ToString(objEGRMasterDictBaseZALVITRO.Where(i => i.Value.ScripCode == ScripSelectedCode).Select(i => i.Value.TickSize).FirstOrDefault());
 
                             if (DecimalPoint == 4)
                                 TickSize = string.Format(double6_N2, Convert.ToDouble(tempTickSizeZALVITRO) / Math.Pow(10, DecimalPoint));
@@ -318,15 +318,15 @@ namespace CommonFrontEnd.ViewModel.Order
 
                             // The face value read here is not displayed. The trading quantity text
                             // is built from the quote unit instead.
-                            long tempFaceValue = objEGRMasterDictBaseZALVITRO.Where(i => i.Value.ScripCode == Convert.ToInt64(ScripSelectedCode)).Select(i => i.Value.FaceValue).FirstOrDefault();
-                            long scode = Convert.ToInt64(ScripSelectedCode);
+                            long tempFaceValue = objEGRMasterDictBaseZALVITRO.Where(i => i.Value.ScripCode == ScripSelectedCode).Select(i => i.Value.FaceValue).FirstOrDefault();
+                            long scode = ScripSelectedCode;
 
                             string tempFaceValueConvert = CommonFunctions.GetQuoteUnitByScripCode(scode);
                             // The quote unit for the scrip is placed into the trading-quantity
                             // format string.
                             TradingQty = string.Format(TradingQtyFormat, tempFaceValueConvert);
 
-                            string tempEGRSM = Convert.ToString(objEGRMasterDictBaseZALVITRO.Where(i => i.Value.ScripCode == Convert.ToInt64(ScripSelectedCode)).Select(i => i.Value.SettlementType).FirstOrDefault());
+                            string tempEGRSM = Convert.ToString(objEGRMasterDictBaseZALVITRO.Where(i => i.Value.ScripCode == ScripSelectedCode).Select(i => i.Value.SettlementType).FirstOrDefault());
 
                             if (!string.IsNullOrEmpty(tempEGRSM))
                             {
@@ -394,11 +394,11 @@ namespace CommonFrontEnd.ViewModel.Order
                     {
                         if (objMastertxtDictBaseNSE != null)
                         {
-                            MarketLot = objMastertxtDictBaseNSE.Where(i => i.Value.ScripCode == Convert.ToInt64(ScripSelectedCode)).Select(i => i.Value.MarketLot).FirstOrDefault();
+                            MarketLot = objMastertxtDictBaseNSE.Where(i => i.Value.ScripCode == ScripSelectedCode).Select(i => i.Value.MarketLot).FirstOrDefault();
                             DisplayMarketLot = MarketLot;
                             // With no matching row, this shows the default of the tick size's
                             // type, which is "0" for a numeric field.
-                            TickSize = objMastertxtDictBaseNSE.Where(i => i.Value.ScripCode == Convert.ToInt64(ScripSelectedCode)).Select(i => i.Value.TickSize).FirstOrDefault().ToString();
+                            TickSize = objMastertxtDictBaseNSE.Where(i => i.Value.ScripCode == ScripSelectedCode).Select(i => i.Value.TickSize).FirstOrDefault().ToString();
                             Group = CommonFunctions.GetGroupName(ScripSelectedCode, CommonFrontEnd.Common.Enumerations.Exchange.NSE, CommonFrontEnd.Common.Enumerations.Segment.Equity);
 
                         }
@@ -410,10 +410,10 @@ namespace CommonFrontEnd.ViewModel.Order
                             // NSE derivatives are read from the same master as NSE equity.
                             if (objMastertxtDictBaseNSE != null)
                             {
-                                MarketLot = objMastertxtDictBaseNSE.Where(i => i.Value.ScripCode == Convert.ToInt64(ScripSelectedCode)).Select(i => i.Value.MarketLot).FirstOrDefault();
+                                MarketLot = objMastertxtDictBaseNSE.Where(i => i.Value.ScripCode == ScripSelectedCode).Select(i => i.Value.MarketLot).FirstOrDefault();
                                 DisplayMarketLot = MarketLot;
 
-                                TickSize = objMastertxtDictBaseNSE.Where(i => i.Value.ScripCode == Convert.ToInt64(ScripSelectedCode)).Select(i => i.Value.TickSize).FirstOrDefault().ToString();
+                                TickSize = objMastertxtDictBaseNSE.Where(i => i.Value.ScripCode == ScripSelectedCode).Select(i => i.Value.TickSize).FirstOrDefault().ToString();
                                 Group = CommonFunctions.GetGroupName(ScripSelectedCode, CommonFrontEnd.Common.Enumerations.Exchange.NSE, CommonFrontEnd.Common.Enumerations.Segment.Derivative);
                             }
                         }
@@ -421,11 +421,11 @@ namespace CommonFrontEnd.ViewModel.Order
                         {
                             if (objMasterCurrencyDictBaseNSE != null)
                             {
-                                MarketLot = objMasterCurrencyDictBaseNSE.Where(i => i.Value.ScripCode == Convert.ToInt64(ScripSelectedCode)).Select(i => i.Value.MarketLot).FirstOrDefault();
+                                MarketLot = objMasterCurrencyDictBaseNSE.Where(i => i.Value.ScripCode == ScripSelectedCode).Select(i => i.Value.MarketLot).FirstOrDefault();
                                 DisplayMarketLot = MarketLot;
                                 // The currency tick is cast to int before display, so any
                                 // fractional part is dropped.
-                                TickSize = objMasterCurrencyDictBaseNSE.Where(i => i.Value.ScripCode == Convert.ToInt64(ScripSelectedCode)).Select(i => Convert.ToInt32(i.Value.TickSize)).FirstOrDefault().ToString();
+                                TickSize = objMasterCurrencyDictBaseNSE.Where(i => i.Value.ScripCode == ScripSelectedCode).Select(i => i.Value.TickSize).FirstOrDefault().ToString();
                                 Group = CommonFunctions.GetGroupName(ScripSelectedCode, CommonFrontEnd.Common.Enumerations.Exchange.NSE, CommonFrontEnd.Common.Enumerations.Segment.Currency);
                             }
                         }
@@ -441,8 +441,8 @@ namespace CommonFrontEnd.ViewModel.Order
                         {
                             // The lot is converted to int. A value outside the int range throws
                             // and is logged by the outer catch.
-                            MarketLot = Convert.ToInt32(objNCDEXMasterDict.Where(i => i.Value.ScripCode == Convert.ToInt64(ScripSelectedCode)).Select(i => i.Value.MarketLot).FirstOrDefault());
-                            TickSize = objNCDEXMasterDict.Where(i => i.Value.ScripCode == Convert.ToInt64(ScripSelectedCode)).Select(i => i.Value.TickSize).FirstOrDefault().ToString();
+                            MarketLot = Convert.ToInt32(objNCDEXMasterDict.Where(i => i.Value.ScripCode == ScripSelectedCode).Select(i => i.Value.MarketLot).FirstOrDefault());
+                            TickSize = objNCDEXMasterDict.Where(i => i.Value.ScripCode == ScripSelectedCode).Select(i => i.Value.TickSize).FirstOrDefault().ToString();
                             Group = CommonFunctions.GetGroupName(ScripSelectedCode, CommonFrontEnd.Common.Enumerations.Exchange.NCDEX, CommonFrontEnd.Common.Enumerations.Segment.Commodity);
 
                         }
@@ -457,8 +457,8 @@ namespace CommonFrontEnd.ViewModel.Order
                     {
                         if (objMCXMasterDict != null)
                         {
-                            MarketLot = Convert.ToInt32(objMCXMasterDict.Where(i => i.Value.ScripCode == Convert.ToInt64(ScripSelectedCode)).Select(i => i.Value.MarketLot).FirstOrDefault());
-                            TickSize = objMCXMasterDict.Where(i => i.Value.ScripCode == Convert.ToInt64(ScripSelectedCode)).Select(i => i.Value.TickSize).FirstOrDefault().ToString();
+                            MarketLot = Convert.ToInt32(objMCXMasterDict.Where(i => i.Value.ScripCode == ScripSelectedCode).Select(i => i.Value.MarketLot).FirstOrDefault());
+                            TickSize = objMCXMasterDict.Where(i => i.Value.ScripCode == ScripSelectedCode).Select(i => i.Value.TickSize).FirstOrDefault().ToString();
                             Group = CommonFunctions.GetGroupName(ScripSelectedCode, CommonFrontEnd.Common.Enumerations.Exchange.MCX, CommonFrontEnd.Common.Enumerations.Segment.Commodity);
                         }
                     }

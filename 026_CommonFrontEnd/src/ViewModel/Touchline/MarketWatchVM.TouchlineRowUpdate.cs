@@ -190,10 +190,10 @@ namespace CommonFrontEnd.ViewModel.Touchline
 				}
 				// The previous change is parsed before the cell is rewritten. It stays 0 when the
 				// cell holds the placeholder or does not parse.
-				double result = 0.0;
+				double previousChange = 0.0;
 				if (touchlineRows[index].ChangeL0 != CW2.XA1D())
 				{
-					double.TryParse(touchlineRows[index].ChangeL0, out result);
+					double.TryParse(touchlineRows[index].ChangeL0, out previousChange);
 				}
 				// Both flags are cleared first, so a stale arrow never survives an update in which
 				// no direction is found.
@@ -209,15 +209,15 @@ namespace CommonFrontEnd.ViewModel.Touchline
 				}
 				// With a previous change of exactly 0, no direction is set, so the first update
 				// and a move away from zero never flash.
-				if (result != 0.0)
+				if (previousChange != 0.0)
 				{
-					double result2 = 0.0;
-					double.TryParse(touchlineRows[index].ChangeL0, out result2);
-					if (result < result2)
+					double currentChange = 0.0;
+					double.TryParse(touchlineRows[index].ChangeL0, out currentChange);
+					if (previousChange < currentChange)
 					{
 						touchlineRows[index].IsChangeValueUp0 = true;
 					}
-					else if (result > result2)
+					else if (previousChange > currentChange)
 					{
 						touchlineRows[index].IsChangeValueUp0 = false;
 					}
@@ -241,20 +241,20 @@ namespace CommonFrontEnd.ViewModel.Touchline
 				{
 					ObjTouchlineDataCollection[index].ShowSymbolColored = null;
 				}
-				double result3 = 0.0;
-				double result4 = 0.0;
-				double.TryParse(scripDetails.ChangePercentage, out result4);
+				double previousChangePercent = 0.0;
+				double currentChangePercent = 0.0;
+				double.TryParse(scripDetails.ChangePercentage, out currentChangePercent);
 				if (touchlineRows[index].ChangePercentage0 != null && touchlineRows[index].ChangePercentage0 != CW2.XA1D())
 				{
 					// The stored percentage carries the suffix appended below. The last two
 					// characters are removed before parsing, which assumes that suffix is two
-					// characters long. If its length changes, the parse fails, result3 stays 0,
+					// characters long. If its length changes, the parse fails, previousChangePercent stays 0,
 					// and every positive change reads as a rise.
-					double.TryParse(touchlineRows[index].ChangePercentage0.Remove(touchlineRows[index].ChangePercentage0.Length - 2, 2), out result3);
+					double.TryParse(touchlineRows[index].ChangePercentage0.Remove(touchlineRows[index].ChangePercentage0.Length - 2, 2), out previousChangePercent);
 				}
-				if (result4 >= 0.0)
+				if (currentChangePercent >= 0.0)
 				{
-					// When the feed sends no percentage, result4 parses to 0 and the cell keeps
+					// When the feed sends no percentage, currentChangePercent parses to 0 and the cell keeps
 					// its old text. The trend below still compares 0 against the old value.
 					if (scripDetails.ChangePercentage != null)
 					{
@@ -265,11 +265,11 @@ namespace CommonFrontEnd.ViewModel.Touchline
 				{
 					touchlineRows[index].ChangePercentage0 = scripDetails.ChangePercentage + CW2.XA4E();
 				}
-				if (result4 > result3)
+				if (currentChangePercent > previousChangePercent)
 				{
 					touchlineRows[index].IsChangePercentUp0 = true;
 				}
-				else if (result4 < result3)
+				else if (currentChangePercent < previousChangePercent)
 				{
 					touchlineRows[index].IsChangePercentUp0 = false;
 				}
@@ -303,9 +303,9 @@ namespace CommonFrontEnd.ViewModel.Touchline
 				}
 				// The previous high is parsed before the overwrite. Only a rise is flagged, and
 				// anything else clears the marker.
-				double result5 = 0.0;
-				double.TryParse(ObjTouchlineDataCollection[index].HighRateL0, out result5);
-				double result6 = 0.0;
+				double previousHighRate = 0.0;
+				double.TryParse(ObjTouchlineDataCollection[index].HighRateL0, out previousHighRate);
+				double currentHighRate = 0.0;
 				ObjTouchlineDataCollection[index].HighRateL0 = ((CommonFunctions.FormatPrice(scripDetails.highRateL, DecimalPnt) == CW2.XA1B()) ? ((!(segmentID == CW2.XA26())) ? CW2.XA1D() : CW2.XA49()) : CommonFunctions.FormatPrice(scripDetails.highRateL, DecimalPnt));
 				if (CommonFunctions.FormatPrice(scripDetails.highRateL, DecimalPnt) == CW2.XA1D() && segmentID == CW2.XA26())
 				{
@@ -314,8 +314,8 @@ namespace CommonFrontEnd.ViewModel.Touchline
 				else
 				{
 					ObjTouchlineDataCollection[index].HighRateL0 = ((CommonFunctions.FormatPrice(scripDetails.highRateL, DecimalPnt) == CW2.XA1B()) ? CW2.XA1D() : CommonFunctions.FormatPrice(scripDetails.highRateL, DecimalPnt));
-					double.TryParse(ObjTouchlineDataCollection[index].HighRateL0, out result6);
-					if (result6 > result5)
+					double.TryParse(ObjTouchlineDataCollection[index].HighRateL0, out currentHighRate);
+					if (currentHighRate > previousHighRate)
 					{
 						ObjTouchlineDataCollection[index].IsHighPriceUp0 = true;
 					}
@@ -325,9 +325,9 @@ namespace CommonFrontEnd.ViewModel.Touchline
 					}
 				}
 				// The previous low is parsed before the overwrite. Only a fall is flagged.
-				double result7 = 0.0;
-				double.TryParse(ObjTouchlineDataCollection[index].LowRateL0, out result7);
-				double result8 = 0.0;
+				double previousLowRate = 0.0;
+				double.TryParse(ObjTouchlineDataCollection[index].LowRateL0, out previousLowRate);
+				double currentLowRate = 0.0;
 				if (CommonFunctions.FormatPrice(scripDetails.lowRateL, DecimalPnt) == CW2.XA1D() && segmentID == CW2.XA26())
 				{
 					ObjTouchlineDataCollection[index].LowRateL0 = CW2.XA49();
@@ -335,8 +335,8 @@ namespace CommonFrontEnd.ViewModel.Touchline
 				else
 				{
 					ObjTouchlineDataCollection[index].LowRateL0 = ((CommonFunctions.FormatPrice(scripDetails.lowRateL, DecimalPnt) == CW2.XA1B()) ? CW2.XA1D() : CommonFunctions.FormatPrice(scripDetails.lowRateL, DecimalPnt));
-					double.TryParse(ObjTouchlineDataCollection[index].LowRateL0, out result8);
-					if (result8 < result7)
+					double.TryParse(ObjTouchlineDataCollection[index].LowRateL0, out currentLowRate);
+					if (currentLowRate < previousLowRate)
 					{
 						ObjTouchlineDataCollection[index].IsLowPriceUp0 = false;
 					}
@@ -414,7 +414,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
 					ObjTouchlineDataCollection[index].StrikePriceL0 = strikePriceText;
 				}
 				ObjTouchlineDataCollection[index].NoOfTrds0 = scripDetails.NoOfTrades;
-				double num8 = (ObjTouchlineDataCollection[index].LTP0 != CW2.XA1D()) ? Convert.ToDouble(ObjTouchlineDataCollection[index].LTP0) : 0.0;
+				double currentLtp = (ObjTouchlineDataCollection[index].LTP0 != CW2.XA1D()) ? Convert.ToDouble(ObjTouchlineDataCollection[index].LTP0) : 0.0;
 				// A quantity trend is only shown when both the old and the new quantity are
 				// non-zero. A quantity appearing or vanishing is not treated as a rise or a fall.
 				if (ObjTouchlineDataCollection[index].BuyQualtity10 != 0.0 && buyQualtity10 != 0.0)
@@ -506,7 +506,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
 						ObjTouchlineDataCollection[index].IsPrevBuyRate10 = null;
 					}
 				}
-				double? num16;
+				double? previousValue;
 				if (ObjTouchlineDataCollection[index].SellQuantity10 != 0.0 && sellQuantity != 0.0)
 				{
 					if (sellQuantity < ObjTouchlineDataCollection[index].SellQuantity10)
@@ -616,20 +616,20 @@ namespace CommonFrontEnd.ViewModel.Touchline
 				{
 					if (previousLtq.HasValue)
 					{
-						double num24 = Convert.ToDouble(ObjTouchlineDataCollection[index].LTQ10);
-						num16 = previousLtq;
-						double? num25 = num16;
-						if (num24 > num25.GetValueOrDefault() && num25.HasValue)
+						double ltqForRise = Convert.ToDouble(ObjTouchlineDataCollection[index].LTQ10);
+						previousValue = previousLtq;
+						double? previousLtqForRise = previousValue;
+						if (ltqForRise > previousLtqForRise.GetValueOrDefault() && previousLtqForRise.HasValue)
 						{
 							ObjTouchlineDataCollection[index].ForegroundLTQ = CW2.XA39();
 							ObjTouchlineDataCollection[index].IsPrevLTQ10 = true;
 						}
 						else
 						{
-							double num26 = Convert.ToDouble(ObjTouchlineDataCollection[index].LTQ10);
-							num16 = previousLtq;
-							double? num27 = num16;
-							if (num26 < num27.GetValueOrDefault() && num27.HasValue)
+							double ltqForFall = Convert.ToDouble(ObjTouchlineDataCollection[index].LTQ10);
+							previousValue = previousLtq;
+							double? previousLtqForFall = previousValue;
+							if (ltqForFall < previousLtqForFall.GetValueOrDefault() && previousLtqForFall.HasValue)
 							{
 								ObjTouchlineDataCollection[index].IsPrevLTQ10 = false;
 								ObjTouchlineDataCollection[index].ForegroundLTQ = CW2.XA44();
@@ -670,13 +670,13 @@ namespace CommonFrontEnd.ViewModel.Touchline
 				{
 					if (previousTotalBuyQty.HasValue)
 					{
-						double num28 = ObjTouchlineDataCollection[index].TotBuyQtyL0;
-						if (num28 > previousTotalBuyQty.GetValueOrDefault())
+						double currentTotalBuyQty = ObjTouchlineDataCollection[index].TotBuyQtyL0;
+						if (currentTotalBuyQty > previousTotalBuyQty.GetValueOrDefault())
 						{
 							ObjTouchlineDataCollection[index].ForegroundTotBuyQtyL1 = CW2.XA39();
 							ObjTouchlineDataCollection[index].IsPrevTotBuyQtyL10 = true;
 						}
-						else if (num28 < previousTotalBuyQty.GetValueOrDefault())
+						else if (currentTotalBuyQty < previousTotalBuyQty.GetValueOrDefault())
 						{
 							ObjTouchlineDataCollection[index].IsPrevTotBuyQtyL10 = false;
 							ObjTouchlineDataCollection[index].ForegroundTotBuyQtyL1 = CW2.XA44();
@@ -716,13 +716,13 @@ namespace CommonFrontEnd.ViewModel.Touchline
 				{
 					if (previousTotalSellQty.HasValue)
 					{
-						double num30 = ObjTouchlineDataCollection[index].TotSellQtyL0;
-						if (num30 > previousTotalSellQty.GetValueOrDefault())
+						double currentTotalSellQty = ObjTouchlineDataCollection[index].TotSellQtyL0;
+						if (currentTotalSellQty > previousTotalSellQty.GetValueOrDefault())
 						{
 							ObjTouchlineDataCollection[index].ForegroundTotSellQtyL1 = CW2.XA39();
 							ObjTouchlineDataCollection[index].IsPrevTotSellQtyL10 = true;
 						}
-						else if (num30 < previousTotalSellQty.GetValueOrDefault())
+						else if (currentTotalSellQty < previousTotalSellQty.GetValueOrDefault())
 						{
 							ObjTouchlineDataCollection[index].IsPrevTotSellQtyL10 = false;
 							ObjTouchlineDataCollection[index].ForegroundTotSellQtyL1 = CW2.XA44();
@@ -769,20 +769,20 @@ namespace CommonFrontEnd.ViewModel.Touchline
 				{
 					if (previousAverageTradePrice.HasValue)
 					{
-						double num32 = Convert.ToDouble(ObjTouchlineDataCollection[index].AvgTrdPr0);
-						num16 = previousAverageTradePrice;
-						double? num33 = num16;
-						if (num32 > num33.GetValueOrDefault() && num33.HasValue)
+						double averageTradePriceForRise = Convert.ToDouble(ObjTouchlineDataCollection[index].AvgTrdPr0);
+						previousValue = previousAverageTradePrice;
+						double? previousAverageTradePriceForRise = previousValue;
+						if (averageTradePriceForRise > previousAverageTradePriceForRise.GetValueOrDefault() && previousAverageTradePriceForRise.HasValue)
 						{
 							ObjTouchlineDataCollection[index].ForegroundAvgTrdPr = CW2.XA39();
 							ObjTouchlineDataCollection[index].IsPrevAvgTrdPrL10 = true;
 						}
 						else
 						{
-							double num34 = Convert.ToDouble(ObjTouchlineDataCollection[index].AvgTrdPr0);
-							num16 = previousAverageTradePrice;
-							double? num35 = num16;
-							if (num34 < num35.GetValueOrDefault() && num35.HasValue)
+							double averageTradePriceForFall = Convert.ToDouble(ObjTouchlineDataCollection[index].AvgTrdPr0);
+							previousValue = previousAverageTradePrice;
+							double? previousAverageTradePriceForFall = previousValue;
+							if (averageTradePriceForFall < previousAverageTradePriceForFall.GetValueOrDefault() && previousAverageTradePriceForFall.HasValue)
 							{
 								ObjTouchlineDataCollection[index].IsPrevAvgTrdPrL10 = false;
 								ObjTouchlineDataCollection[index].ForegroundAvgTrdPr = CW2.XA44();
@@ -823,20 +823,20 @@ namespace CommonFrontEnd.ViewModel.Touchline
 				{
 					if (previousLtp.HasValue)
 					{
-						double num36 = Convert.ToDouble(ObjTouchlineDataCollection[index].LTP0);
-						num16 = previousLtp;
-						double? num37 = num16;
-						if (num36 > num37.GetValueOrDefault() && num37.HasValue)
+						double ltpForRise = Convert.ToDouble(ObjTouchlineDataCollection[index].LTP0);
+						previousValue = previousLtp;
+						double? previousLtpForRise = previousValue;
+						if (ltpForRise > previousLtpForRise.GetValueOrDefault() && previousLtpForRise.HasValue)
 						{
 							ObjTouchlineDataCollection[index].ForegroundLTP = CW2.XA39();
 							ObjTouchlineDataCollection[index].IsPrevLTP0 = true;
 						}
 						else
 						{
-							double num38 = Convert.ToDouble(ObjTouchlineDataCollection[index].LTP0);
-							num16 = previousLtp;
-							double? num39 = num16;
-							if (num38 < num39.GetValueOrDefault() && num39.HasValue)
+							double ltpForFall = Convert.ToDouble(ObjTouchlineDataCollection[index].LTP0);
+							previousValue = previousLtp;
+							double? previousLtpForFall = previousValue;
+							if (ltpForFall < previousLtpForFall.GetValueOrDefault() && previousLtpForFall.HasValue)
 							{
 								ObjTouchlineDataCollection[index].IsPrevLTP0 = false;
 								ObjTouchlineDataCollection[index].ForegroundLTP = CW2.XA44();
@@ -969,11 +969,11 @@ namespace CommonFrontEnd.ViewModel.Touchline
 				// set in this call.
 				if (scripDetails.Exchange == CW2.XA35() && scripDetails.Segment_Market == CW2.XA31())
 				{
-					double result9 = 0.0;
-					double result10 = 0.0;
+					double previousUpperRange = 0.0;
+					double currentUpperRange = 0.0;
 					if (ObjTouchlineDataCollection[index].UpperLPPRange0 != CW2.XA1D())
 					{
-						double.TryParse(ObjTouchlineDataCollection[index].UpperLPPRange0, out result9);
+						double.TryParse(ObjTouchlineDataCollection[index].UpperLPPRange0, out previousUpperRange);
 					}
 					// A negative rate leaves the old range in place, which reads as unchanged.
 					if (scripDetails.borrowRate >= 0.0)
@@ -982,13 +982,13 @@ namespace CommonFrontEnd.ViewModel.Touchline
 					}
 					if (ObjTouchlineDataCollection[index].UpperLPPRange0 != CW2.XA1D())
 					{
-						double.TryParse(ObjTouchlineDataCollection[index].UpperLPPRange0, out result10);
+						double.TryParse(ObjTouchlineDataCollection[index].UpperLPPRange0, out currentUpperRange);
 					}
-					if (result10 > result9)
+					if (currentUpperRange > previousUpperRange)
 					{
 						ObjTouchlineDataCollection[index].IsURUp0 = true;
 					}
-					else if (result10 < result9)
+					else if (currentUpperRange < previousUpperRange)
 					{
 						ObjTouchlineDataCollection[index].IsURUp0 = false;
 					}
@@ -996,11 +996,11 @@ namespace CommonFrontEnd.ViewModel.Touchline
 					{
 						ObjTouchlineDataCollection[index].IsURUp0 = null;
 					}
-					double result11 = 0.0;
-					double result12 = 0.0;
+					double previousLowerRange = 0.0;
+					double currentLowerRange = 0.0;
 					if (ObjTouchlineDataCollection[index].LowerLPPRange0 != CW2.XA1D())
 					{
-						double.TryParse(ObjTouchlineDataCollection[index].LowerLPPRange0, out result11);
+						double.TryParse(ObjTouchlineDataCollection[index].LowerLPPRange0, out previousLowerRange);
 					}
 					if (scripDetails.borrowAmt >= 0.0)
 					{
@@ -1008,13 +1008,13 @@ namespace CommonFrontEnd.ViewModel.Touchline
 					}
 					if (ObjTouchlineDataCollection[index].LowerLPPRange0 != CW2.XA1D())
 					{
-						double.TryParse(ObjTouchlineDataCollection[index].LowerLPPRange0, out result12);
+						double.TryParse(ObjTouchlineDataCollection[index].LowerLPPRange0, out currentLowerRange);
 					}
-					if (result12 > result11)
+					if (currentLowerRange > previousLowerRange)
 					{
 						ObjTouchlineDataCollection[index].IsLRUp0 = true;
 					}
-					else if (result12 < result11)
+					else if (currentLowerRange < previousLowerRange)
 					{
 						ObjTouchlineDataCollection[index].IsLRUp0 = false;
 					}
@@ -1022,11 +1022,11 @@ namespace CommonFrontEnd.ViewModel.Touchline
 					{
 						ObjTouchlineDataCollection[index].IsLRUp0 = null;
 					}
-					double result13 = 0.0;
-					double result14 = 0.0;
+					double previousVolAsk = 0.0;
+					double currentVolAsk = 0.0;
 					if (ObjTouchlineDataCollection[index].VolAsk0 != CW2.XA1D())
 					{
-						double.TryParse(ObjTouchlineDataCollection[index].VolAsk0, out result13);
+						double.TryParse(ObjTouchlineDataCollection[index].VolAsk0, out previousVolAsk);
 					}
 					if (scripDetails.lendAmt > 0.0)
 					{
@@ -1034,13 +1034,13 @@ namespace CommonFrontEnd.ViewModel.Touchline
 					}
 					if (ObjTouchlineDataCollection[index].VolAsk0 != CW2.XA1D())
 					{
-						double.TryParse(ObjTouchlineDataCollection[index].VolAsk0, out result14);
+						double.TryParse(ObjTouchlineDataCollection[index].VolAsk0, out currentVolAsk);
 					}
-					if (result13 < result14)
+					if (previousVolAsk < currentVolAsk)
 					{
 						ObjTouchlineDataCollection[index].IsImpVolUp0 = true;
 					}
-					else if (result13 > result14)
+					else if (previousVolAsk > currentVolAsk)
 					{
 						ObjTouchlineDataCollection[index].IsImpVolUp0 = false;
 					}
@@ -1084,23 +1084,23 @@ namespace CommonFrontEnd.ViewModel.Touchline
 				bestSellRate = (!string.IsNullOrEmpty(ObjTouchlineDataCollection[index].SellRate10)) ? new double?(Convert.ToDouble(ObjTouchlineDataCollection[index].SellRate10)) : null;
 				if (bestBuyRate.HasValue && bestSellRate.HasValue && bestBuyRate.GetValueOrDefault() != 0.0 && bestSellRate.GetValueOrDefault() != 0.0)
 				{
-					double result15 = 0.0;
+					double previousSpread = 0.0;
 					if (!string.IsNullOrEmpty(ObjTouchlineDataCollection[index].Spread0))
 					{
-						double.TryParse(ObjTouchlineDataCollection[index].Spread0, out result15);
+						double.TryParse(ObjTouchlineDataCollection[index].Spread0, out previousSpread);
 					}
 					double? spread = bestSellRate - bestBuyRate;
 					ObjTouchlineDataCollection[index].Spread0 = spread.HasValue ? spread.GetValueOrDefault().ToString(CW2.XA49()) : null;
-					double result16 = 0.0;
+					double currentSpread = 0.0;
 					if (!string.IsNullOrEmpty(ObjTouchlineDataCollection[index].Spread0))
 					{
-						double.TryParse(ObjTouchlineDataCollection[index].Spread0, out result16);
+						double.TryParse(ObjTouchlineDataCollection[index].Spread0, out currentSpread);
 					}
-					if (result15 < result16)
+					if (previousSpread < currentSpread)
 					{
 						ObjTouchlineDataCollection[index].IsPrevSpread0 = true;
 					}
-					else if (result15 > result16)
+					else if (previousSpread > currentSpread)
 					{
 						ObjTouchlineDataCollection[index].IsPrevSpread0 = false;
 					}

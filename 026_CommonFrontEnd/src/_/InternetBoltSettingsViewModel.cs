@@ -158,11 +158,11 @@ namespace 슥
                     var bolt_settings = Application.Current.Windows.OfType<InternetBoltSettings>().FirstOrDefault();
                     if (bolt_settings != null)
                     {
-                        bolt_settings.슻슱.Text = MulticastAddress;
-                        bolt_settings.슻시.Text = MulticastPort;
+                        bolt_settings.txtAddress.Text = MulticastAddress;
+                        bolt_settings.txtPort.Text = MulticastPort;
                         // The interface IP is shown in both modes, even when the field is
                         // disabled.
-                        bolt_settings.슻슪.Text = InterfaceIP;
+                        bolt_settings.txtInterfaceIP.Text = InterfaceIP;
                     }
                 }
             }
@@ -193,9 +193,9 @@ namespace 슥
                     var bolt_settings = Application.Current.Windows.OfType<InternetBoltSettings>().FirstOrDefault();
                     if (bolt_settings != null)
                     {
-                        bolt_settings.슻슱.Text = UdpAddress;
-                        bolt_settings.슻시.Text = UdpPort;
-                        bolt_settings.슻슪.Text = InterfaceIP;
+                        bolt_settings.txtAddress.Text = UdpAddress;
+                        bolt_settings.txtPort.Text = UdpPort;
+                        bolt_settings.txtInterfaceIP.Text = InterfaceIP;
                     }
                 }
             }
@@ -241,12 +241,12 @@ namespace 슥
         public InternetBoltSettingsViewModel()
         {
             if (InternetBoltSettingsMode.BroadcastMode == wn.싧쌏())
-             Application.Current.Windows.OfType<InternetBoltSettings>().FirstOrDefault().슻슱.Text = MulticastAddress;
+             Application.Current.Windows.OfType<InternetBoltSettings>().FirstOrDefault().txtAddress.Text = MulticastAddress;
 
             else
-             Application.Current.Windows.OfType<InternetBoltSettings>().FirstOrDefault().슻슱.Text = UdpAddress;
+             Application.Current.Windows.OfType<InternetBoltSettings>().FirstOrDefault().txtAddress.Text = UdpAddress;
 
-            Application.Current.Windows.OfType<InternetBoltSettings>().FirstOrDefault().슻슪.Text = InterfaceIP;
+            Application.Current.Windows.OfType<InternetBoltSettings>().FirstOrDefault().txtInterfaceIP.Text = InterfaceIP;
         }
 
 

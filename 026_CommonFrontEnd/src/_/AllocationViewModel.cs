@@ -90,7 +90,7 @@ namespace 슥
                 if (SelectedSplitInstruction != null)
                 {
                     if (AllocationWindow == null) AllocationWindow = System.Windows.Application.Current.Windows.OfType<AllocationScreen>().FirstOrDefault();
-                    SelectedGridIndex = AllocationWindow.슱슾.SelectedIndex;
+                    SelectedGridIndex = AllocationWindow.dgSplitInstruction.SelectedIndex;
                     this.LoadSelectedInstruction();
                 }
                 NotifyPropertyChanged(b.wn.쌂실());
@@ -929,7 +929,7 @@ namespace 슥
             Enabledvisiblity = true;
             if (AllocationWindow != null)
             {                
-                CommonFunctions.SubscribeDatagridKeyEvents(AllocationWindow.슱슾, AllocationWindow.슱싵, AllocationWindow.슱슷);
+                CommonFunctions.SubscribeDatagridKeyEvents(AllocationWindow.dgSplitInstruction, AllocationWindow.슱싵, AllocationWindow.슱슷);
             }
            
         }
@@ -939,7 +939,7 @@ namespace 슥
             AllocationWindow = System.Windows.Application.Current.Windows.OfType<AllocationScreen>().FirstOrDefault();           
             if (AllocationWindow != null)
             {               
-                CommonFunctions.SubscribeDatagridKeyEvents(AllocationWindow.슱슾, AllocationWindow.슱싵, AllocationWindow.슱슷);
+                CommonFunctions.SubscribeDatagridKeyEvents(AllocationWindow.dgSplitInstruction, AllocationWindow.슱싵, AllocationWindow.슱슷);
             }
         }
 

@@ -46,9 +46,9 @@ namespace CommonFrontEnd.View.Auction
             CommonFunctions.SetWindowsLocation(this);
             // Any open AuctionIntermediate window is closed along with this one; FirstOrDefault
             // gives null when none exists, and the null-conditional calls then do nothing.
-            var x = Application.Current.Windows.OfType<AuctionIntermediate>().FirstOrDefault();
-            CommonFunctions.RemoveFromWindowsDict(x?.Name);
-            x?.Close();
+            var intermediateWindow = Application.Current.Windows.OfType<AuctionIntermediate>().FirstOrDefault();
+            CommonFunctions.RemoveFromWindowsDict(intermediateWindow?.Name);
+            intermediateWindow?.Close();
             MainWindowVM.FocusOnMainWindow.Invoke();
         }
         private void Window_MouseLeftButtonUp(object sender, MouseButtonEventArgs e)

@@ -92,14 +92,14 @@ namespace CommonFrontEnd.View.Auction
                 if (dgr != null)
                 {
                     var rowIndex = dgr.GetIndex();
-                    var itemtable = AuctionfromMarketWatch.SelectedIndex;
+                    var selectedIndex = AuctionfromMarketWatch.SelectedIndex;
                     // GetIndex returns -1 for a row not bound to an item, and such rows are
                     // skipped.
                     if (rowIndex > -1)
                     {
                         // Reselecting only when the row differs avoids redundant selection
                         // changes.
-                        if (rowIndex != itemtable)
+                        if (rowIndex != selectedIndex)
                         {
                             IntermediateforMarketWatchVM.ItemSetFocus(AuctionfromMarketWatch, rowIndex);
                         }
@@ -121,10 +121,10 @@ namespace CommonFrontEnd.View.Auction
                     if (dgr != null)
                     {
                         var rowIndex = dgr.GetIndex();
-                        var itemtable = AuctionfromMarketWatch.SelectedIndex;
+                        var selectedIndex = AuctionfromMarketWatch.SelectedIndex;
                         if (rowIndex > -1)
                         {
-                            if (rowIndex != itemtable)
+                            if (rowIndex != selectedIndex)
                             {
                                 IntermediateforMarketWatchVM.ItemSetFocus(AuctionfromMarketWatch, rowIndex);
                             }

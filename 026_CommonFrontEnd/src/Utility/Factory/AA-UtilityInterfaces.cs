@@ -115,23 +115,23 @@ namespace CommonFrontEnd.Utility.Factory
         public static IDBProvider CreateInstance( string pstrDBType = "SQLiteDBProvider" )
         {
             // The name is upper-cased, so any stored keys must be upper-case to be found.
-            Type coreUIStateType = GetDBProviderType(pstrDBType.ToUpper());
-            if ( coreUIStateType == null )
+            Type dbProviderType = GetDBProviderType(pstrDBType.ToUpper());
+            if ( dbProviderType == null )
             {
                 // An unknown provider name yields UnknownDBProvider rather than null.
                 return new CommonFrontEnd.Utility.DBProvider.UnknownDBProvider();
             }
             else
             {
-                return Activator.CreateInstance(coreUIStateType, true) as IDBProvider;
+                return Activator.CreateInstance(dbProviderType, true) as IDBProvider;
             }
         }
 
-        private static Type GetDBProviderType(string pstrExtension)
+        private static Type GetDBProviderType(string pstrDBType)
         {
-            if ( dicDBProvider.ContainsKey(pstrExtension) )
+            if ( dicDBProvider.ContainsKey(pstrDBType) )
             {
-                return dicDBProvider.Where( x => x.Key == pstrExtension )
+                return dicDBProvider.Where( x => x.Key == pstrDBType )
                                     .Select( y => y.Value )
                                     .FirstOrDefault();
             }

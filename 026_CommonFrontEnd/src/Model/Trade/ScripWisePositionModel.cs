@@ -125,7 +125,7 @@ namespace CommonFrontEnd.Model.Trade
         /// <summary>
         /// avg buy rate in four decimal plces
         /// </summary>
-        private double AvgBuyRateIn4Decimal3;
+        private double _AvgBuyRateIn4Decimal;
 
         /// <summary>
         /// This four-decimal buy rate has no change notification, unlike the string and sort pair
@@ -133,8 +133,8 @@ namespace CommonFrontEnd.Model.Trade
         /// </summary>
         public double AvgBuyRateIn4Decimal
         {
-            get { return AvgBuyRateIn4Decimal3; }
-            set { AvgBuyRateIn4Decimal3 = value; }
+            get { return _AvgBuyRateIn4Decimal; }
+            set { _AvgBuyRateIn4Decimal = value; }
         }
 
 

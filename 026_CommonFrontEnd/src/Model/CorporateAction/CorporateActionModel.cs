@@ -40,7 +40,7 @@ namespace CommonFrontEnd.Model.CorporateAction
         /// only the data fields.
         /// </summary>
         [System.Diagnostics.DebuggerBrowsable(System.Diagnostics.DebuggerBrowsableState.Never)]
-        private System.ComponentModel.PropertyChangedEventHandler PropertyChanged1;
+        private System.ComponentModel.PropertyChangedEventHandler _propertyChanged;
 
         /// <summary>
         /// Hand-written event accessors that add and remove handlers without a lock, so
@@ -52,7 +52,7 @@ namespace CommonFrontEnd.Model.CorporateAction
             {
                 // Snapshot the current list; a competing subscriber may replace it before the swap
                 // below.
-                System.ComponentModel.PropertyChangedEventHandler handler = PropertyChanged1;
+                System.ComponentModel.PropertyChangedEventHandler handler = _propertyChanged;
                 System.ComponentModel.PropertyChangedEventHandler handler2;
                 System.ComponentModel.PropertyChangedEventHandler value2;
                 do
@@ -63,13 +63,13 @@ namespace CommonFrontEnd.Model.CorporateAction
                     value2 = (System.ComponentModel.PropertyChangedEventHandler)System.Delegate.Combine(handler2, value);
                     // Publish only if the field still holds the snapshot; otherwise
                     // CompareExchange returns the newer list and the loop retries with it.
-                    handler = System.Threading.Interlocked.CompareExchange(ref PropertyChanged1, value2, handler2);
+                    handler = System.Threading.Interlocked.CompareExchange(ref _propertyChanged, value2, handler2);
                 }
                 while ((object)handler != handler2);
             }
             remove
             {
-                System.ComponentModel.PropertyChangedEventHandler handler = PropertyChanged1;
+                System.ComponentModel.PropertyChangedEventHandler handler = _propertyChanged;
                 System.ComponentModel.PropertyChangedEventHandler handler2;
                 System.ComponentModel.PropertyChangedEventHandler value2;
                 do
@@ -78,7 +78,7 @@ namespace CommonFrontEnd.Model.CorporateAction
                     // Removing a handler that was never added leaves the list unchanged, and the
                     // swap still succeeds.
                     value2 = (System.ComponentModel.PropertyChangedEventHandler)System.Delegate.Remove(handler2, value);
-                    handler = System.Threading.Interlocked.CompareExchange(ref PropertyChanged1, value2, handler2);
+                    handler = System.Threading.Interlocked.CompareExchange(ref _propertyChanged, value2, handler2);
                 }
                 while ((object)handler != handler2);
             }
@@ -92,13 +92,13 @@ namespace CommonFrontEnd.Model.CorporateAction
         {
             // With no subscribers the event is skipped, so setters cost nothing before the record
             // is bound.
-            if ((object)this.PropertyChanged1 != null)
+            if ((object)this._propertyChanged != null)
             {
                 var e = new System.ComponentModel.PropertyChangedEventArgs(propertyName);
 
                 // Handlers run on the caller's thread; setters used from a background thread raise
                 // the event there.
-                PropertyChanged1(this, e);
+                _propertyChanged(this, e);
             }
         }
 

@@ -16,7 +16,7 @@ namespace CommonFrontEnd.Model.CorporateAction
         /// Backing delegate for PropertyChanged, hidden from the debugger.
         /// </summary>
         [System.Diagnostics.DebuggerBrowsable(System.Diagnostics.DebuggerBrowsableState.Never)]
-        private System.ComponentModel.PropertyChangedEventHandler PropertyChanged1;
+        private System.ComponentModel.PropertyChangedEventHandler _propertyChanged;
 
         #region
         /// <summary>
@@ -27,7 +27,7 @@ namespace CommonFrontEnd.Model.CorporateAction
         {
             add
             {
-                System.ComponentModel.PropertyChangedEventHandler handler = PropertyChanged1;
+                System.ComponentModel.PropertyChangedEventHandler handler = _propertyChanged;
                 System.ComponentModel.PropertyChangedEventHandler handler2;
                 System.ComponentModel.PropertyChangedEventHandler value2;
                 do
@@ -35,20 +35,20 @@ namespace CommonFrontEnd.Model.CorporateAction
                     handler2 = handler;
                     value2 = (System.ComponentModel.PropertyChangedEventHandler)System.Delegate.Combine(handler2, value);
                     // Retry when another thread changed the list between the read and the swap.
-                    handler = System.Threading.Interlocked.CompareExchange(ref PropertyChanged1, value2, handler2);
+                    handler = System.Threading.Interlocked.CompareExchange(ref _propertyChanged, value2, handler2);
                 }
                 while ((object)handler != handler2);
             }
             remove
             {
-                System.ComponentModel.PropertyChangedEventHandler handler = PropertyChanged1;
+                System.ComponentModel.PropertyChangedEventHandler handler = _propertyChanged;
                 System.ComponentModel.PropertyChangedEventHandler handler2;
                 System.ComponentModel.PropertyChangedEventHandler value2;
                 do
                 {
                     handler2 = handler;
                     value2 = (System.ComponentModel.PropertyChangedEventHandler)System.Delegate.Remove(handler2, value);
-                    handler = System.Threading.Interlocked.CompareExchange(ref PropertyChanged1, value2, handler2);
+                    handler = System.Threading.Interlocked.CompareExchange(ref _propertyChanged, value2, handler2);
                 }
                 while ((object)handler != handler2);
             }
@@ -60,9 +60,9 @@ namespace CommonFrontEnd.Model.CorporateAction
         /// </summary>
         private void NotifyPropertyChanged(string propertyName)
         {
-            if (PropertyChanged1 != null)
+            if (_propertyChanged != null)
             {
-                PropertyChanged1(this, new System.ComponentModel.PropertyChangedEventArgs(propertyName));
+                _propertyChanged(this, new System.ComponentModel.PropertyChangedEventArgs(propertyName));
             }
         }
         #endregion

@@ -50,7 +50,7 @@ namespace CommonFrontEnd.Model.Trade
         /// Backing delegate for the event, hidden from the debugger.
         /// </summary>
         [System.Diagnostics.DebuggerBrowsable(System.Diagnostics.DebuggerBrowsableState.Never)]
-        private System.ComponentModel.PropertyChangedEventHandler PropertyChanged1;
+        private System.ComponentModel.PropertyChangedEventHandler _propertyChanged;
 
 
         /// <summary>
@@ -61,7 +61,7 @@ namespace CommonFrontEnd.Model.Trade
         {
             add
             {
-                System.ComponentModel.PropertyChangedEventHandler handler = PropertyChanged1;
+                System.ComponentModel.PropertyChangedEventHandler handler = _propertyChanged;
                 System.ComponentModel.PropertyChangedEventHandler handler2;
                 System.ComponentModel.PropertyChangedEventHandler value2;
                 do
@@ -70,13 +70,13 @@ namespace CommonFrontEnd.Model.Trade
                     value2 = (System.ComponentModel.PropertyChangedEventHandler)System.Delegate.Combine(handler2, value);
                     // On a lost race CompareExchange returns the winner's list, and the loop
                     // combines again on top of it.
-                    handler = System.Threading.Interlocked.CompareExchange(ref PropertyChanged1, value2, handler2);
+                    handler = System.Threading.Interlocked.CompareExchange(ref _propertyChanged, value2, handler2);
                 }
                 while ((object)handler != handler2);
             }
             remove
             {
-                System.ComponentModel.PropertyChangedEventHandler handler = PropertyChanged1;
+                System.ComponentModel.PropertyChangedEventHandler handler = _propertyChanged;
                 System.ComponentModel.PropertyChangedEventHandler handler2;
                 System.ComponentModel.PropertyChangedEventHandler value2;
                 do
@@ -85,7 +85,7 @@ namespace CommonFrontEnd.Model.Trade
                     value2 = (System.ComponentModel.PropertyChangedEventHandler)System.Delegate.Remove(handler2, value);
                     // Delegate.Remove returns null once the last handler goes, leaving the event
                     // empty.
-                    handler = System.Threading.Interlocked.CompareExchange(ref PropertyChanged1, value2, handler2);
+                    handler = System.Threading.Interlocked.CompareExchange(ref _propertyChanged, value2, handler2);
                 }
                 while ((object)handler != handler2);
             }
@@ -97,13 +97,13 @@ namespace CommonFrontEnd.Model.Trade
         public void NotifyPropertyChanged(string propertyName = "")
         {
             // Skips the event allocation when nothing is subscribed.
-            if ((object)this.PropertyChanged1 != null)
+            if ((object)this._propertyChanged != null)
             {
                 var e = new System.ComponentModel.PropertyChangedEventArgs(propertyName);
 
                 // Invoked on the setting thread; WPF marshals scalar property changes, but
                 // handlers in code must handle threading themselves.
-                PropertyChanged1(this, e);
+                _propertyChanged(this, e);
             }
         }
 

@@ -157,13 +157,13 @@ namespace CommonFrontEnd.ViewModel.Touchline
 					// That exception is caught below, and the rest of the row is left as it was.
 					if (SharedMemories.MasterSharedMemory.objMasterDerivativeDictBaseZALVITRO[scripCode].InstrumentType == CW2.XA21())
 					{
-						string lTPBCast = CommonFunctions.GetLTPBCast(Convert.ToInt32(SharedMemories.MasterSharedMemory.objMasterDerivativeDictBaseZALVITRO[scripCode].AssestTokenNum), CW2.XA4B());
-						string lTP = ObjTouchlineDataCollection[index].LTP0;
-						if (!string.IsNullOrEmpty(lTPBCast) && !string.IsNullOrEmpty(lTP))
+						string underlyingLtp = CommonFunctions.GetLTPBCast(Convert.ToInt32(SharedMemories.MasterSharedMemory.objMasterDerivativeDictBaseZALVITRO[scripCode].AssestTokenNum), CW2.XA4B());
+						string ltp = ObjTouchlineDataCollection[index].LTP0;
+						if (!string.IsNullOrEmpty(underlyingLtp) && !string.IsNullOrEmpty(ltp))
 						{
 							// Decimal subtraction keeps the premium or discount free of binary
 							// rounding noise. Either side being blank clears the cell.
-							touchlineRows[index].PremDisc = Convert.ToString(Convert.ToDecimal(lTP) - Convert.ToDecimal(lTPBCast));
+							touchlineRows[index].PremDisc = Convert.ToString(Convert.ToDecimal(ltp) - Convert.ToDecimal(underlyingLtp));
 						}
 						else
 						{
@@ -172,11 +172,11 @@ namespace CommonFrontEnd.ViewModel.Touchline
 					}
 					else if (SharedMemories.MasterSharedMemory.objMasterDerivativeDictBaseZALVITRO[scripCode].InstrumentType == CW2.XA1A())
 					{
-						string lTPBCast2 = CommonFunctions.GetLTPBCast(Convert.ToInt32(SharedMemories.MasterSharedMemory.objMasterDerivativeDictBaseZALVITRO[scripCode].AssestTokenNum), CW2.XA4D());
-						string lTP2 = ObjTouchlineDataCollection[index].LTP0;
-						if (!string.IsNullOrEmpty(lTPBCast2) && !string.IsNullOrEmpty(lTP2))
+						string underlyingLtp = CommonFunctions.GetLTPBCast(Convert.ToInt32(SharedMemories.MasterSharedMemory.objMasterDerivativeDictBaseZALVITRO[scripCode].AssestTokenNum), CW2.XA4D());
+						string ltp = ObjTouchlineDataCollection[index].LTP0;
+						if (!string.IsNullOrEmpty(underlyingLtp) && !string.IsNullOrEmpty(ltp))
 						{
-							touchlineRows[index].PremDisc = Convert.ToString(Convert.ToDecimal(lTP2) - Convert.ToDecimal(lTPBCast2));
+							touchlineRows[index].PremDisc = Convert.ToString(Convert.ToDecimal(ltp) - Convert.ToDecimal(underlyingLtp));
 						}
 						else
 						{
@@ -403,8 +403,8 @@ namespace CommonFrontEnd.ViewModel.Touchline
 				}
 				else
 				{
-					string strikePrice2 = CommonFunctions.GetStrikePrice((long)ObjTouchlineDataCollection[index].Scriptcode0, CW2.XA57(), scripSegment);
-					if (!string.IsNullOrEmpty(strikePrice2) && CommonFunctions.GetStrikePrice((long)ObjTouchlineDataCollection[index].Scriptcode0, CW2.XA57(), scripSegment) != CW2.XA1D())
+					string strikePrice = CommonFunctions.GetStrikePrice((long)ObjTouchlineDataCollection[index].Scriptcode0, CW2.XA57(), scripSegment);
+					if (!string.IsNullOrEmpty(strikePrice) && CommonFunctions.GetStrikePrice((long)ObjTouchlineDataCollection[index].Scriptcode0, CW2.XA57(), scripSegment) != CW2.XA1D())
 					{
 						strikePriceText = string.Format(CW2.XA36(), Convert.ToDouble(CommonFunctions.GetStrikePrice((long)ObjTouchlineDataCollection[index].Scriptcode0, CW2.XA57(), scripSegment)) / Math.Pow(10.0, DecimalPnt));
 					}

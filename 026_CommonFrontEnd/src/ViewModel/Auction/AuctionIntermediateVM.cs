@@ -384,92 +384,92 @@ namespace CommonFrontEnd.ViewModel.Auction
                 {
                         // Works on a snapshot of all rows. Each row's old rate is raised by the
                         // entered amount, for example 100.50 + 2.25 = 102.75.
-                        foreach (AuctionIntermediateModel value2 in IntermediateCollection.ToList())
+                        foreach (AuctionIntermediateModel intermediateRow in IntermediateCollection.ToList())
                         {
                             // Reply and NewRate are cleared first, so that results from an earlier
                             // run do not linger on a row.
-                            value2.Reply = t.Args(typeof(b).TypeHandle, 1113416367);
-                            value2.NewRate = t.Args(typeof(b).TypeHandle, 1113416367);
-                            var CBRate = Convert.ToString(Convert.ToDecimal(value2.OldRate) + Convert.ToDecimal(txtAddSubRate));
+                            intermediateRow.Reply = t.Args(typeof(b).TypeHandle, 1113416367);
+                            intermediateRow.NewRate = t.Args(typeof(b).TypeHandle, 1113416367);
+                            var CBRate = Convert.ToString(Convert.ToDecimal(intermediateRow.OldRate) + Convert.ToDecimal(txtAddSubRate));
                             var errMsg1 = t.Args(typeof(b).TypeHandle, 1113416367);
                             var field1 = t.Args(typeof(b).TypeHandle, 1113416367);
-                            bool isValid1 = Validations.ValidateAuctionPrice1(value2.SCode, CBRate, ref errMsg1, ref field1, 'R');
+                            bool isValid1 = Validations.ValidateAuctionPrice1(intermediateRow.SCode, CBRate, ref errMsg1, ref field1, 'R');
                             if (!isValid1)
                             {
-                                value2.Reply = errMsg1;
+                                intermediateRow.Reply = errMsg1;
                                 // When the computed rate fails price validation it is still shown,
                                 // so the trader can see what was rejected.
-                                value2.NewRate = CBRate;
+                                intermediateRow.NewRate = CBRate;
                             }
                             else
                             {
-                                bool isValid2 = CheckRateRestrictionWhileAddSub(CBRate, value2.CutoffRate, value2.FloorPrice, ref errMsg1);
+                                bool isValid2 = CheckRateRestrictionWhileAddSub(CBRate, intermediateRow.CutoffRate, intermediateRow.FloorPrice, ref errMsg1);
                                 if (!isValid2)
                                 {
-                                    value2.Reply = errMsg1;
+                                    intermediateRow.Reply = errMsg1;
                                 }
                                 // NewRate is set even when the floor check fails. ConfirmCmd
                                 // repeats the check, so such a row is not sent.
-                                value2.NewRate = CBRate;
+                                intermediateRow.NewRate = CBRate;
                             }
                         }
                 }
                 else if (SelectedBulkModify == Resource_StringDecryption.LBL_REDUCE_SELETED_ROW)
                 {
-                        foreach (AuctionIntermediateModel value2 in IntermediateCollection.ToList())
+                        foreach (AuctionIntermediateModel intermediateRow in IntermediateCollection.ToList())
                         {
-                            value2.Reply = t.Args(typeof(b).TypeHandle, 1113416367);
-                            value2.NewRate = t.Args(typeof(b).TypeHandle, 1113416367);
+                            intermediateRow.Reply = t.Args(typeof(b).TypeHandle, 1113416367);
+                            intermediateRow.NewRate = t.Args(typeof(b).TypeHandle, 1113416367);
                             // Each row's old rate is lowered by the entered amount, for example
                             // 100.50 - 2.25 = 98.25. The result may fall below the floor and is
                             // then flagged.
-                            var CBRate = Convert.ToString(Convert.ToDecimal(value2.OldRate) - Convert.ToDecimal(txtAddSubRate));
+                            var CBRate = Convert.ToString(Convert.ToDecimal(intermediateRow.OldRate) - Convert.ToDecimal(txtAddSubRate));
                             var errMsg1 = t.Args(typeof(b).TypeHandle, 1113416367);
                             var field1 = t.Args(typeof(b).TypeHandle, 1113416367);
-                            bool isValid1 = Validations.ValidateAuctionPrice1(value2.SCode, CBRate, ref errMsg1, ref field1, 'R');
+                            bool isValid1 = Validations.ValidateAuctionPrice1(intermediateRow.SCode, CBRate, ref errMsg1, ref field1, 'R');
                             if (!isValid1)
                             {
-                                value2.Reply = errMsg1;
-                                value2.NewRate = CBRate;
+                                intermediateRow.Reply = errMsg1;
+                                intermediateRow.NewRate = CBRate;
                             }
                             else
                             {
-                                bool isValid2 = CheckRateRestrictionWhileAddSub(CBRate, value2.CutoffRate, value2.FloorPrice, ref errMsg1);
+                                bool isValid2 = CheckRateRestrictionWhileAddSub(CBRate, intermediateRow.CutoffRate, intermediateRow.FloorPrice, ref errMsg1);
                                 if (!isValid2)
                                 {
-                                    value2.Reply = errMsg1;
+                                    intermediateRow.Reply = errMsg1;
                                 }
-                                value2.NewRate = CBRate;
+                                intermediateRow.NewRate = CBRate;
                             }
                         }
                 }
                 else if (SelectedBulkModify == Resource_StringDecryption.LBL_MODIFY_ALL_ROW)
                 {
-                        foreach (AuctionIntermediateModel value2 in IntermediateCollection.ToList())
+                        foreach (AuctionIntermediateModel intermediateRow in IntermediateCollection.ToList())
                         {
-                            value2.Reply = t.Args(typeof(b).TypeHandle, 1113416367);
-                            value2.NewRate = t.Args(typeof(b).TypeHandle, 1113416367);
+                            intermediateRow.Reply = t.Args(typeof(b).TypeHandle, 1113416367);
+                            intermediateRow.NewRate = t.Args(typeof(b).TypeHandle, 1113416367);
                             // Every row gets the same entered rate instead of a rate derived from
                             // its old rate.
                             var CBRate = Convert.ToString(Convert.ToDecimal(txtAddSubRate));
                             var errMsg1 = t.Args(typeof(b).TypeHandle, 1113416367);
                             var field1 = t.Args(typeof(b).TypeHandle, 1113416367);
-                            bool isValid1 = Validations.ValidateAuctionPrice1(value2.SCode, CBRate, ref errMsg1, ref field1, 'R');
+                            bool isValid1 = Validations.ValidateAuctionPrice1(intermediateRow.SCode, CBRate, ref errMsg1, ref field1, 'R');
                             if (!isValid1)
                             {
-                                value2.Reply = errMsg1;
+                                intermediateRow.Reply = errMsg1;
                                 // Unlike the add and reduce modes, an invalid rate is not kept in
                                 // this mode.
-                                value2.NewRate = t.Args(typeof(b).TypeHandle, 1113416367);
+                                intermediateRow.NewRate = t.Args(typeof(b).TypeHandle, 1113416367);
                             }
                             else
                             {
-                                bool isValid2 = CheckRateRestrictionWhileAddSub(CBRate, value2.CutoffRate, value2.FloorPrice, ref errMsg1);
+                                bool isValid2 = CheckRateRestrictionWhileAddSub(CBRate, intermediateRow.CutoffRate, intermediateRow.FloorPrice, ref errMsg1);
                                 if (!isValid2)
                                 {
-                                    value2.Reply = errMsg1;
+                                    intermediateRow.Reply = errMsg1;
                                 }
-                                value2.NewRate = CBRate;
+                                intermediateRow.NewRate = CBRate;
                             }
                         }
                 }
@@ -530,9 +530,9 @@ namespace CommonFrontEnd.ViewModel.Auction
             IntermediateAuctionOrderQueue?.Clear();
             AuctionOrderRequestProcessor AR = new AuctionOrderRequestProcessor(new ModifyAuctionOrder());
             string tmpClientId;
-            foreach (AuctionIntermediateModel value1 in IntermediateCollection)
+            foreach (AuctionIntermediateModel intermediateRow in IntermediateCollection)
             {
-                tmpClientId = (string.IsNullOrEmpty(value1.ClientId)) ? value1.ClientId?.Trim().ToUpper() : value1.ClientId;
+                tmpClientId = (string.IsNullOrEmpty(intermediateRow.ClientId)) ? intermediateRow.ClientId?.Trim().ToUpper() : intermediateRow.ClientId;
                 if (!string.IsNullOrEmpty(tmpClientId))
                 {
                     // A short or complete client id found in the profiling list is replaced by its
@@ -540,13 +540,13 @@ namespace CommonFrontEnd.ViewModel.Auction
                     if (ClientProfilingVM.GetInstance.ObjClientCollection.Any(a => a.ShortClientId == tmpClientId) || ClientProfilingVM.GetInstance.ObjClientCollection.Any(a => a.CompleteClientId == tmpClientId))
                         tmpClientId = ClientProfilingVM.GetInstance.ObjClientCollection.FirstOrDefault(a => (a.ShortClientId == tmpClientId || a.CompleteClientId == tmpClientId)).CompleteClientId;
                     else
-                        tmpClientId = value1.ClientId.Trim().ToUpper();
+                        tmpClientId = intermediateRow.ClientId.Trim().ToUpper();
                 }
                 var errlException = t.Args(typeof(b).TypeHandle, 1113416367);
                 var field = t.Args(typeof(b).TypeHandle, 1113416367);
                 // A price failure marks the row and skips it straight away. A client id failure
                 // falls through and is reported together with the floor check below.
-                bool success = Validations.ValidateAuctionPrice1(value1.SCode, value1.NewRate, ref errlException, ref field, 'R');
+                bool success = Validations.ValidateAuctionPrice1(intermediateRow.SCode, intermediateRow.NewRate, ref errlException, ref field, 'R');
                 if (success)
                 {
                     success = Validations.ValidateClientID1(tmpClientId, ref errlException, ref field);
@@ -555,42 +555,42 @@ namespace CommonFrontEnd.ViewModel.Auction
                 {
                     if (!success)
                     {
-                        value1.Reply = errlException;
-                        value1.NewRate = t.Args(typeof(b).TypeHandle, 1113416367);
+                        intermediateRow.Reply = errlException;
+                        intermediateRow.NewRate = t.Args(typeof(b).TypeHandle, 1113416367);
                         continue;
                     }
                 }
                 // The floor check runs again on the final NewRate, because it may have been edited
                 // after AddSubRate ran.
-                bool isValid2 = CheckRateRestrictionWhileAddSub(value1.NewRate, value1.CutoffRate, value1.FloorPrice, ref errlException);
+                bool isValid2 = CheckRateRestrictionWhileAddSub(intermediateRow.NewRate, intermediateRow.CutoffRate, intermediateRow.FloorPrice, ref errlException);
                 if (!success || !isValid2)
                 {
-                    value1.Reply = errlException;
-                    value1.NewRate = t.Args(typeof(b).TypeHandle, 1113416367);
+                    intermediateRow.Reply = errlException;
+                    intermediateRow.NewRate = t.Args(typeof(b).TypeHandle, 1113416367);
                 }
                 else
                 {
                     AuctionOrderModel auctionOrder = new AuctionOrderModel();
-                    auctionOrder.ScripCode_l = Convert.ToInt32(value1.SCode); //Instrument code.
+                    auctionOrder.ScripCode_l = Convert.ToInt32(intermediateRow.SCode); //Instrument code.
                     // Message tag, offer id, delivery type and scrip name come from the stored
                     // order keyed by OrderKey, not from the grid row. The row's OrderKey must
                     // therefore be present in AuctionOrderMemory.
-                    auctionOrder.MessageTag = MainWindowVM.AuctionOrderMemory[value1.OrderKey].MessageTag;
-                    auctionOrder.OrderKey_l = value1.OrderKey;
-                    auctionOrder.OfferQty_l = value1.OfferQty; //The Actual Quantity.
+                    auctionOrder.MessageTag = MainWindowVM.AuctionOrderMemory[intermediateRow.OrderKey].MessageTag;
+                    auctionOrder.OrderKey_l = intermediateRow.OrderKey;
+                    auctionOrder.OfferQty_l = intermediateRow.OfferQty; //The Actual Quantity.
                     // The display rate is turned into the integer wire rate by scaling by 100. For
                     // example, 102.75 becomes 10275. Convert.ToInt32 on a double rounds to the
                     // nearest integer, and a midpoint goes to the even neighbour.
-                    var CBRateInDouble = (Convert.ToDouble(value1.NewRate) * 100);
+                    var CBRateInDouble = (Convert.ToDouble(intermediateRow.NewRate) * 100);
                     auctionOrder.OfferRate_l = Convert.ToInt32(CBRateInDouble);
-                    auctionOrder.OfferId_l = MainWindowVM.AuctionOrderMemory[value1.OrderKey].OfferId_l;
+                    auctionOrder.OfferId_l = MainWindowVM.AuctionOrderMemory[intermediateRow.OrderKey].OfferId_l;
                     // Screen id 15 marks the request as coming from this window. The response
                     // handler only writes reply text back to a row for this id.
                     auctionOrder.ScreenId = 15;
                     auctionOrder.NoticeNo_ca = UtilityAuctionDetails.GetInstance.AuctionNoticeNo;
-                    auctionOrder.DelvType_ca = string.IsNullOrEmpty(MainWindowVM.AuctionOrderMemory[value1.OrderKey].DelvType_ca) ? t.Args(typeof(b).TypeHandle, 1113416367) : MainWindowVM.AuctionOrderMemory[value1.OrderKey].DelvType_ca;
+                    auctionOrder.DelvType_ca = string.IsNullOrEmpty(MainWindowVM.AuctionOrderMemory[intermediateRow.OrderKey].DelvType_ca) ? t.Args(typeof(b).TypeHandle, 1113416367) : MainWindowVM.AuctionOrderMemory[intermediateRow.OrderKey].DelvType_ca;
                     auctionOrder.ClientId_ca = tmpClientId; //Client Id clientid
-                    auctionOrder.ScripName_ca = MainWindowVM.AuctionOrderMemory[value1.OrderKey].ScripName_ca;
+                    auctionOrder.ScripName_ca = MainWindowVM.AuctionOrderMemory[intermediateRow.OrderKey].ScripName_ca;
 
                     msg = string.Empty;
                     title = string.Empty;
@@ -607,15 +607,15 @@ namespace CommonFrontEnd.ViewModel.Auction
                             MessageBoxResult result = MessageBox.Show(msg, t.Args(typeof(b).TypeHandle, 1113416400), MessageBoxButton.YesNo, MessageBoxImage.Question);
                             if (MessageBoxResult.No == result)
                             {
-                                value1.Reply = Resource_StringDecryption.LBL_SKIPPING + auctionOrder.ClientId_ca + t.Args(typeof(b).TypeHandle, 1113416219);
-                                value1.NewRate = t.Args(typeof(b).TypeHandle, 1113416367);
+                                intermediateRow.Reply = Resource_StringDecryption.LBL_SKIPPING + auctionOrder.ClientId_ca + t.Args(typeof(b).TypeHandle, 1113416219);
+                                intermediateRow.NewRate = t.Args(typeof(b).TypeHandle, 1113416367);
                                 continue;
                             }
                         }
                         else
                         {
-                            value1.Reply = msg;
-                            value1.NewRate = t.Args(typeof(b).TypeHandle, 1113416367);
+                            intermediateRow.Reply = msg;
+                            intermediateRow.NewRate = t.Args(typeof(b).TypeHandle, 1113416367);
                             continue;
                         }
                     }
@@ -635,22 +635,22 @@ namespace CommonFrontEnd.ViewModel.Auction
                             // the queue.
                             if (msg.Contains(t.Args(typeof(b).TypeHandle, 1667430518)) && MessageBoxResult.No == result)
                             {
-                                value1.Reply = Resource_StringDecryption.LBL_SKIPPING + auctionOrder.ClientId_ca + t.Args(typeof(b).TypeHandle, 1113416194);
-                                value1.NewRate = t.Args(typeof(b).TypeHandle, 1113416367);
+                                intermediateRow.Reply = Resource_StringDecryption.LBL_SKIPPING + auctionOrder.ClientId_ca + t.Args(typeof(b).TypeHandle, 1113416194);
+                                intermediateRow.NewRate = t.Args(typeof(b).TypeHandle, 1113416367);
                                 continue;
                             }
                             else if (MessageBoxResult.No == result)
                             {
-                                value1.Reply = Resource_StringDecryption.LBL_SKIPPING + auctionOrder.ClientId_ca + t.Args(typeof(b).TypeHandle, 1113416219);
-                                value1.NewRate = t.Args(typeof(b).TypeHandle, 1113416367);
+                                intermediateRow.Reply = Resource_StringDecryption.LBL_SKIPPING + auctionOrder.ClientId_ca + t.Args(typeof(b).TypeHandle, 1113416219);
+                                intermediateRow.NewRate = t.Args(typeof(b).TypeHandle, 1113416367);
                                 continue;
                             }
 
                         }
                         else
                         {
-                            value1.Reply = msg;
-                            value1.NewRate = t.Args(typeof(b).TypeHandle, 1113416367);
+                            intermediateRow.Reply = msg;
+                            intermediateRow.NewRate = t.Args(typeof(b).TypeHandle, 1113416367);
                             continue;
                         }
                     }

@@ -297,8 +297,8 @@ namespace CommonFrontEnd.ViewModel
         public string SaveData()
         {
             int count = 0;
-            string[] array = new string[5];
-            string[] array1 = new string[5];
+            string[] arrParameters = new string[5];
+            string[] arrValues = new string[5];
             string[] arrScreenField;
             int i;
             int j;
@@ -340,8 +340,8 @@ namespace CommonFrontEnd.ViewModel
             // Each row takes k slots, and two extra slots follow. Example: if k were 16, with 2
             // shown rows and 3 stored ids, the arrays get (3 + 2) * 16 + 2 = 82 slots. Stored ids
             // that are also shown are counted twice, so some slots stay unused.
-            Array.Resize(ref array, ((htScreens.Count + arrLstIDsForNO.Count) * k) + 2);
-            Array.Resize(ref array1, ((htScreens.Count + arrLstIDsForNO.Count) * k) + 2);
+            Array.Resize(ref arrParameters, ((htScreens.Count + arrLstIDsForNO.Count) * k) + 2);
+            Array.Resize(ref arrValues, ((htScreens.Count + arrLstIDsForNO.Count) * k) + 2);
 
             // i1 counts rows written, and i counts every list item. The source record is i + 1
             // because record 0 is the header, and Position = i keeps each column's place in the
@@ -357,21 +357,21 @@ namespace CommonFrontEnd.ViewModel
                     for (j = 0; j <= k; j++)
                     {
                         if (arrayUserScreenFieldFieldName[j] == null)
-                            array[i1 * k + j] = i1.ToString();
+                            arrParameters[i1 * k + j] = i1.ToString();
                         else
-                            array[i1 * k + j] = arrayUserScreenFieldFieldName[j] + i1.ToString();
+                            arrParameters[i1 * k + j] = arrayUserScreenFieldFieldName[j] + i1.ToString();
 
                         if (mobjRecordHelper.getField(i + 1, j) != null)
-                            array1[(i1 * k) + j] = mobjRecordHelper.getField(i + 1, j);
+                            arrValues[(i1 * k) + j] = mobjRecordHelper.getField(i + 1, j);
                     }
                     // These assignments run after the copy loop, so they replace any values copied
                     // from the loaded record.
-                    array1[i1 * k + (int)ScreenColumnFields.UserId] = ULD.UserId.ToString();
-                    array1[i1 * k + (int)ScreenColumnFields.ModeId] = BowConstants.BOWDef.ScreenConstants.MODE_THICK_CLIENT.ToString();
-                    array1[i1 * k + (int)ScreenColumnFields.ScreenID] = mintScreenId.ToString();
-                    array1[i1 * k + (int)ScreenColumnFields.Position] = i.ToString();
-                    array1[(i1 * k) + (int)ScreenColumnFields.Width] = chkMarketData.Width0.ToString(); ;
-                    array1[(i1 * k) + (int)ScreenColumnFields.ScreenFieldID] = chkMarketData.Id0.ToString();
+                    arrValues[i1 * k + (int)ScreenColumnFields.UserId] = ULD.UserId.ToString();
+                    arrValues[i1 * k + (int)ScreenColumnFields.ModeId] = BowConstants.BOWDef.ScreenConstants.MODE_THICK_CLIENT.ToString();
+                    arrValues[i1 * k + (int)ScreenColumnFields.ScreenID] = mintScreenId.ToString();
+                    arrValues[i1 * k + (int)ScreenColumnFields.Position] = i.ToString();
+                    arrValues[(i1 * k) + (int)ScreenColumnFields.Width] = chkMarketData.Width0.ToString(); ;
+                    arrValues[(i1 * k) + (int)ScreenColumnFields.ScreenFieldID] = chkMarketData.Id0.ToString();
                     i1++;
                 }
                 i++;
@@ -389,28 +389,28 @@ namespace CommonFrontEnd.ViewModel
                     for (j = 0; j <= k; j++)
                     {
                         if (arrayUserScreenFieldFieldName[j] != null)
-                            array[i1 * k + j] = arrayUserScreenFieldFieldName[j] + i1.ToString();
+                            arrParameters[i1 * k + j] = arrayUserScreenFieldFieldName[j] + i1.ToString();
                         else
-                            array[i1 * k + j] = i1.ToString();
+                            arrParameters[i1 * k + j] = i1.ToString();
 
                         if (arrScreenField != null)
                         {
                             if (arrScreenField[(int)ScreenColumnFields.IsDefault] == IGRCommonStrings.ACTIVE && AdditionalCheckForIsRemovable(arrScreenField[(int)ScreenColumnFields.List]))
-                                array1[(i1 * k) + j] = IGRCommonStrings.NULL;
+                                arrValues[(i1 * k) + j] = IGRCommonStrings.NULL;
                         }
                         else
-                            array1[(i1 * k) + j] = IGRCommonStrings.NULL;
+                            arrValues[(i1 * k) + j] = IGRCommonStrings.NULL;
                     }
                     // This line and the two after it index arrScreenField directly, so they need a
                     // record whose ScreenFieldID matches the key.
                     if (arrScreenField[(int)ScreenColumnFields.IsDefault] == IGRCommonStrings.DB_OPERATION_SELECT)
-                        array1[(i1 * k) + (int)ScreenColumnFields.Width] = IGRCommonStrings.ENTRY_TYPE_APPLICABLE;
+                        arrValues[(i1 * k) + (int)ScreenColumnFields.Width] = IGRCommonStrings.ENTRY_TYPE_APPLICABLE;
 
                     index = 0;
-                    array1[i1 * k + index] = arrScreenField[index];
+                    arrValues[i1 * k + index] = arrScreenField[index];
                     // The last slot of the row carries the REMOVABLE flag saved for this id when
                     // the profile loaded.
-                    array1[(i1 * k + k) - 1] = htScreens[enumKeys.Current].ToString();
+                    arrValues[(i1 * k + k) - 1] = htScreens[enumKeys.Current].ToString();
                     i1++;
                 }
             }
@@ -418,9 +418,9 @@ namespace CommonFrontEnd.ViewModel
 
             // The row count goes three slots from the end, in both arrays at the same index, so
             // the server reads how many k-slot rows precede it.
-            array[array.Length - 3] = BowConstants.BOWDef.ScreenConstants.PARAMROWCOUNT;
-            array1[array.Length - 3] = i1.ToString();
-            lstrServerResponse = launchpad.GetDataFromServer(BowConstants.BOWDef.ScreenConstants.URL_EDIT_USER_SCREEN_FIELDS, array, array1, false, null, false, IGRCommonStrings.NULL);
+            arrParameters[arrParameters.Length - 3] = BowConstants.BOWDef.ScreenConstants.PARAMROWCOUNT;
+            arrValues[arrParameters.Length - 3] = i1.ToString();
+            lstrServerResponse = launchpad.GetDataFromServer(BowConstants.BOWDef.ScreenConstants.URL_EDIT_USER_SCREEN_FIELDS, arrParameters, arrValues, false, null, false, IGRCommonStrings.NULL);
 
             try
             {

@@ -407,7 +407,7 @@ namespace CommonFrontEnd.ViewModel
 
         public static void CloseWindowsOnEscape_Click()
         {
-            bool flag = false;
+            bool windowHidden = false;
             List<Window> windows = new List<Window>();
             windows = windowCollectionDict.Values.ToList();
             var count = windows.Count;
@@ -425,18 +425,18 @@ namespace CommonFrontEnd.ViewModel
                 // that is normal or maximised is the only one acted on.
                 if (Window.Visibility == Visibility.Visible)
                     if ((Window.WindowState == WindowState.Maximized || Window.WindowState == WindowState.Normal))
-                        if (!flag)
+                        if (!windowHidden)
                         {
                             // The window is removed from windowCollectionDict before it is hidden,
                             // so the next Escape moves on to the previous window rather than
                             // finding this one again.
                             CommonFunctions.RemoveFromWindowsDict(Window?.Name);
                             Window?.Hide();
-                            flag = true;
+                            windowHidden = true;
                             MainWindowGotFocus();
                             // The loop stops after one window, so each Escape hides exactly one
                             // window. This also means the else branch below can never be reached,
-                            // because flag is still false whenever the loop arrives here.
+                            // because windowHidden is still false whenever the loop arrives here.
                             break;
                         }
                         else

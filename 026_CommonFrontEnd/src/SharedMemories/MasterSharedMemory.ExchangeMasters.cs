@@ -308,7 +308,7 @@ namespace CommonFrontEnd.SharedMemories
         /// </summary>
         public static bool ReadNseMasters()
         {
-            bool flag = true;
+            bool mastersRead = true;
             bool isUnZipped = true;
 
             string masterFile = ProjectSpecificConstants.NseMasterFileName;
@@ -567,7 +567,7 @@ namespace CommonFrontEnd.SharedMemories
                 // A read failure returns false. Rows loaded before the failure stay in the
                 // lookups, unsorted.
                 MessageBox.Show("Issue in Reading NSEFO Masters");
-                flag = false;
+                mastersRead = false;
             }
             finally
             {
@@ -578,7 +578,7 @@ namespace CommonFrontEnd.SharedMemories
                 #endregion
             }
 
-            return flag;
+            return mastersRead;
         }
 
         /// <summary>

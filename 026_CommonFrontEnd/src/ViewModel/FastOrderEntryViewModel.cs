@@ -918,10 +918,10 @@ namespace CommonFrontEnd.ViewModel
             {
                 if (((FrameworkElement)((TextBox)sender).TemplatedParent).Name == b.wn.슨쌁())
                 {
-                    int num;
+                    int parsedScripCode;
                     // Is a Numeric value
-                    int.TryParse(txtbox.Text, out num);
-                    if (num != 0)
+                    int.TryParse(txtbox.Text, out parsedScripCode);
+                    if (parsedScripCode != 0)
                     {
                         tmpScripCode = Convert.ToInt64(txtbox.Text);
                     }

@@ -197,11 +197,11 @@ namespace CommonFrontEnd.ViewModel.Auction
 
                         if (index != -1 && obj.ReplyCode_s == 0)
                         {
-                            (IntermediateCollection[index] as AuctionIntermediateModel).OfferQty = obj.OfferQty_l;
-                            (IntermediateCollection[index] as AuctionIntermediateModel).OldRate = string.Format(t.Args(typeof(b).TypeHandle, 1667430465), (Convert.ToDecimal(obj.OfferRate_l / Math.Pow(10, Convert.ToInt32(2))))).ToString();
-                            (IntermediateCollection[index] as AuctionIntermediateModel).NewRate = t.Args(typeof(b).TypeHandle, 1113416367);
-                            (IntermediateCollection[index] as AuctionIntermediateModel).OfferId = obj.OfferId_l;
-                            (IntermediateCollection[index] as AuctionIntermediateModel).OrderKey = obj.OrderKey_l;
+                            IntermediateCollection[index].OfferQty = obj.OfferQty_l;
+                            IntermediateCollection[index].OldRate = string.Format(t.Args(typeof(b).TypeHandle, 1667430465), (Convert.ToDecimal(obj.OfferRate_l / Math.Pow(10, 2))));
+                            IntermediateCollection[index].NewRate = t.Args(typeof(b).TypeHandle, 1113416367);
+                            IntermediateCollection[index].OfferId = obj.OfferId_l;
+                            IntermediateCollection[index].OrderKey = obj.OrderKey_l;
                         }
                     }
                 }
@@ -333,7 +333,7 @@ namespace CommonFrontEnd.ViewModel.Auction
                 auction.CutOffRateInDouble = auc.CutOffRate;
                 // The floor price is looked up by scrip code and scaled from hundredths. For
                 // example, 9500 becomes 95.00.
-                auction.FloorPrice = string.Format(t.Args(typeof(b).TypeHandle, 1667430465), (Convert.ToDecimal(MainWindowVM.AuctionMaster[Convert.ToInt32(auction.SCode)].FloorPrice_l / Math.Pow(10, Convert.ToInt32(2))))).ToString();
+                auction.FloorPrice = string.Format(t.Args(typeof(b).TypeHandle, 1667430465), (Convert.ToDecimal(MainWindowVM.AuctionMaster[Convert.ToInt32(auction.SCode)].FloorPrice_l / Math.Pow(10, 2))));
                 auction.OrderKey = auc.OrderKey;
                 auction.OfferId = auc.Id;
                 IntermediateCollection?.Add(auction);
@@ -356,7 +356,7 @@ namespace CommonFrontEnd.ViewModel.Auction
                         // Only the first cut-off entry of the broadcast is used. The formatted
                         // value is divided by 100, while CutOffRateInDouble keeps the raw integer
                         // value.
-                        a.CutoffRate = string.Format(t.Args(typeof(b).TypeHandle, 1667430465), (obj.DetBestCutOffRates_sa[0].CutOffRate_l / Math.Pow(10, Convert.ToInt32(2)))).ToString();
+                        a.CutoffRate = string.Format(t.Args(typeof(b).TypeHandle, 1667430465), (obj.DetBestCutOffRates_sa[0].CutOffRate_l / Math.Pow(10, 2)));
                         a.CutOffRateInDouble = obj.DetBestCutOffRates_sa[0].CutOffRate_l;
                     });
             }

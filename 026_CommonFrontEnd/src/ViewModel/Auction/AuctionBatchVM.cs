@@ -1250,7 +1250,7 @@ namespace CommonFrontEnd.ViewModel.Auction
         string Rate(string a)
         {
             string orderRate = string.Empty;
-            orderRate = string.Format("{0:0.00}", Convert.ToDecimal(a)).ToString();
+            orderRate = string.Format("{0:0.00}", Convert.ToDecimal(a));
             return orderRate;
         }
 

@@ -370,7 +370,7 @@ namespace CommonFrontEnd.ViewModel.Auction
                 if (BroadcastMaster.BroadcastMasterMemory.objScripDetailsConDictAuction != null &&
                     BroadcastMaster.BroadcastMasterMemory.objScripDetailsConDictAuction.ContainsKey(Convert.ToInt32(obj.ScripCode_l)))
                 {
-                    obj.CutOff = string.Format("{0:F}", Convert.ToDecimal(BroadcastMaster.BroadcastMasterMemory.objScripDetailsConDictAuction[Convert.ToInt32(obj.ScripCode_l)].DetBestCutOffRates_sa[0].CutOffRate_l / Math.Pow(10, 2))).ToString();
+                    obj.CutOff = string.Format("{0:F}", Convert.ToDecimal(BroadcastMaster.BroadcastMasterMemory.objScripDetailsConDictAuction[Convert.ToInt32(obj.ScripCode_l)].DetBestCutOffRates_sa[0].CutOffRate_l / Math.Pow(10, 2)));
                     obj.CutOffRate = BroadcastMaster.BroadcastMasterMemory.objScripDetailsConDictAuction[Convert.ToInt32(obj.ScripCode_l)].DetBestCutOffRates_sa[0].CutOffRate_l / Math.Pow(10, 2);
                 }
                 else
@@ -639,15 +639,15 @@ namespace CommonFrontEnd.ViewModel.Auction
             newItem.OrderKey = objAuctionOrderRequestModel.OrderKey_l;
             newItem.ExecQty_l = objAuctionOrderRequestModel.ExecQty_l;
             newItem.Filler_s = objAuctionOrderRequestModel.Filler_ca;
-            newItem.Rate = string.Format("{0:F}", Convert.ToDecimal(objAuctionOrderRequestModel.OfferRate_l / Math.Pow(10, 2))).ToString();
+            newItem.Rate = string.Format("{0:F}", Convert.ToDecimal(objAuctionOrderRequestModel.OfferRate_l / Math.Pow(10, 2)));
             newItem.Rate_l = objAuctionOrderRequestModel.OfferRate_l;
-            newItem.Deviation = string.Format("{0:F}", CalculateDeviation(newItem.Rate_l, objAuctionOrderRequestModel.ScripCode_l)).ToString();
+            newItem.Deviation = string.Format("{0:F}", CalculateDeviation(newItem.Rate_l, objAuctionOrderRequestModel.ScripCode_l));
             newItem.DeviationInDouble = CalculateDeviation(newItem.Rate_l, objAuctionOrderRequestModel.ScripCode_l);
 
 
             if (BroadcastMaster.BroadcastMasterMemory.objScripDetailsConDictAuction != null && BroadcastMaster.BroadcastMasterMemory.objScripDetailsConDictAuction.ContainsKey(objAuctionOrderRequestModel.ScripCode_l))
             {
-                newItem.CutOff = string.Format("{0:F}", Convert.ToDecimal(BroadcastMaster.BroadcastMasterMemory.objScripDetailsConDictAuction[objAuctionOrderRequestModel.ScripCode_l].DetBestCutOffRates_sa[0].CutOffRate_l / Math.Pow(10, 2))).ToString();
+                newItem.CutOff = string.Format("{0:F}", Convert.ToDecimal(BroadcastMaster.BroadcastMasterMemory.objScripDetailsConDictAuction[objAuctionOrderRequestModel.ScripCode_l].DetBestCutOffRates_sa[0].CutOffRate_l / Math.Pow(10, 2)));
                 newItem.CutOffRate = BroadcastMaster.BroadcastMasterMemory.objScripDetailsConDictAuction[objAuctionOrderRequestModel.ScripCode_l].DetBestCutOffRates_sa[0].CutOffRate_l / Math.Pow(10, 2);
             }
             else
@@ -921,7 +921,7 @@ namespace CommonFrontEnd.ViewModel.Auction
                 (from Auction_Pending_Model in AuctionPendingCollection where Auction_Pending_Model.ScripCode_l == Convert.ToString(obj.InstrumentCode_l) select Auction_Pending_Model).ToList().ForEach(Auction_Pending_Model =>
                 {
                     Auction_Pending_Model.CutOffRate = obj.DetBestCutOffRates_sa[0].CutOffRate_l / Math.Pow(10, 2);
-                    Auction_Pending_Model.CutOff = string.Format("{0:F}", (obj.DetBestCutOffRates_sa[0].CutOffRate_l / Math.Pow(10, 2))).ToString();
+                    Auction_Pending_Model.CutOff = string.Format("{0:F}", (obj.DetBestCutOffRates_sa[0].CutOffRate_l / Math.Pow(10, 2)));
 
                     if (CalculateOfferSpread(obj.DetBestCutOffRates_sa[0].CutOffRate_l, Auction_Pending_Model.Rate_l, Auction_Pending_Model.LastTradedPrice) != 0)
                     {

@@ -893,22 +893,22 @@ namespace CommonFrontEnd.ViewModel.Touchline
 				{
 					if (DecimalPnt == 2)
 					{
-						ObjTouchlineDataCollection[index].LifetimeHigh0 = string.Format(CW2.XA51(), Convert.ToDecimal(scripDetails.lifetimeHigh)).ToString();
+						ObjTouchlineDataCollection[index].LifetimeHigh0 = string.Format(CW2.XA51(), Convert.ToDecimal(scripDetails.lifetimeHigh));
 					}
 					else if (DecimalPnt == 4)
 					{
-						ObjTouchlineDataCollection[index].LifetimeHigh0 = string.Format(CW2.XA36(), Convert.ToDecimal(scripDetails.lifetimeHigh)).ToString();
+						ObjTouchlineDataCollection[index].LifetimeHigh0 = string.Format(CW2.XA36(), Convert.ToDecimal(scripDetails.lifetimeHigh));
 					}
 				}
 				if (scripDetails.lifetimeLow != 0.0)
 				{
 					if (DecimalPnt == 2)
 					{
-						ObjTouchlineDataCollection[index].LifetimeLow0 = string.Format(CW2.XA51(), Convert.ToDecimal(scripDetails.lifetimeLow)).ToString();
+						ObjTouchlineDataCollection[index].LifetimeLow0 = string.Format(CW2.XA51(), Convert.ToDecimal(scripDetails.lifetimeLow));
 					}
 					else if (DecimalPnt == 4)
 					{
-						ObjTouchlineDataCollection[index].LifetimeLow0 = string.Format(CW2.XA36(), Convert.ToDecimal(scripDetails.lifetimeLow)).ToString();
+						ObjTouchlineDataCollection[index].LifetimeLow0 = string.Format(CW2.XA36(), Convert.ToDecimal(scripDetails.lifetimeLow));
 					}
 				}
 				// Tender status applies only to scrips in the commodity master. Both early returns

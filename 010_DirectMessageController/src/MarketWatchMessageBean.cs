@@ -618,8 +618,7 @@ namespace DirectMessageController
                 l_strBuilder.Append("|");
                 l_strBuilder.Append("|");
                 l_strBuilder.Append("|");
-                String l_Output = l_strBuilder.ToString();
-                return l_Output;
+                return l_strBuilder.ToString();
             }
             catch (Exception e)
             {
@@ -995,8 +994,7 @@ namespace DirectMessageController
                 }
                 l_strBuilder.Append("|");
 
-                String l_Output = l_strBuilder.ToString();
-                return l_Output;
+                return l_strBuilder.ToString();
             }
             catch (Exception e)
             {

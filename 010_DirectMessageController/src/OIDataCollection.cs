@@ -52,8 +52,7 @@ namespace DirectMessageController
             {
                 // An unknown key yields null rather than throwing, since Hashtable's indexer
                 // returns null for a missing key.
-                OIDetail lobjValue = (OIDetail)mobjOICollection[pintKey];
-                return lobjValue;
+                return (OIDetail)mobjOICollection[pintKey];
             }
             return null;
         }

@@ -65,8 +65,7 @@ Public Class RSSReadClass
 
     Public Shared Function ReadRssDataAsXmlDocument(ByVal pstrUrl As String, Optional ByVal pstrUserName As String = "", Optional ByVal pstrpassword As String = "", Optional ByVal pstrDomain As String = "") As SyndicationFeed
         Dim xmlFeed As XmlDocument = ReadXmlDocument(pstrUrl, pstrUserName, pstrpassword, pstrDomain)
-        Dim objFeed As SyndicationFeed = ConvertXmlDocumentToRssFeed(xmlFeed, pstrUrl)
-        Return objFeed
+        Return ConvertXmlDocumentToRssFeed(xmlFeed, pstrUrl)
 
     End Function
 

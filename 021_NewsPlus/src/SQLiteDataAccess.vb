@@ -147,8 +147,7 @@ Public Class SQLiteDataAccess
             ' so "Jan 5 2010 3:45:00 PM" splits into Jan,5,2010,3,45,00,"",PM and gives 2010-01-05
             ' 15:45:00. Without that space there is no index 7, the call throws and Now is
             ' returned.
-            Dim ldtDate As Date = New Date(lstrItems(2), GetMonth(lstrItems(0)), lstrItems(1), GetHour(lstrItems(3), lstrItems(7)), lstrItems(4), lstrItems(5))
-            Return ldtDate
+            Return New Date(lstrItems(2), GetMonth(lstrItems(0)), lstrItems(1), GetHour(lstrItems(3), lstrItems(7)), lstrItems(4), lstrItems(5))
 
         Catch ex As Exception
             Trace.WriteLine("Error in SQLDataAccess.GetDate.  " & ex.Message)

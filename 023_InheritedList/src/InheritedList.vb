@@ -624,8 +624,7 @@ Public Class InheritedList
             ' PIPE. Fewer than two segments gives Nothing.
             Dim objStrArr As String() = objStrBldr.Split(CChar(DESTKN))
             If Not objStrArr Is Nothing AndAlso objStrArr.Length > 1 Then
-                Dim objHeaders As String() = objStrArr(1).Split(CChar(PIPE))
-                Return objHeaders
+                Return objStrArr(1).Split(CChar(PIPE))
             Else
                 'Log error here
                 WriteLog(GETCOLHDR_NULL_DATASTR)

@@ -670,8 +670,7 @@ Partial Public Class InheritedVirtualListfast
                     lbuildHeader.Append(PIPE_SEPARATOR_STRING)
                     lbuildHeader.Append(larrColumnHeaders(4).ToString)
 
-                    Dim strHeader As String = lbuildHeader.ToString
-                    Return strHeader
+                    Return lbuildHeader.ToString
                 End If
             End If
             Return Nothing

@@ -2370,8 +2370,7 @@ Namespace LocalDb
             End Function
 
             Private Shared Function ConvertFunction(ByVal pstrValue As String) As String
-                Dim strResult As String = RemoveFunction(pstrValue)
-                Return strResult
+                Return RemoveFunction(pstrValue)
             End Function
 
             ''' <summary>

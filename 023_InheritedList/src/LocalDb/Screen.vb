@@ -621,7 +621,7 @@ Namespace LocalDb
                             If CDbl(larrFieldSumValue(lintRScrFieldCount)) = 0 Then
                                 lstrRecordData = lstrRecordData & EMPTYSTRING
                             ElseIf larrFieldCount(lintRScrFieldCount) <> 0 Then
-                                lstrRecordData = lstrRecordData & CStr(Convert.ToDouble(CDbl(larrFieldSumValue(lintRScrFieldCount)) / larrFieldCount(lintRScrFieldCount)))
+                                lstrRecordData = lstrRecordData & CStr(CDbl(larrFieldSumValue(lintRScrFieldCount)) / larrFieldCount(lintRScrFieldCount))
                             Else
                                 lstrRecordData = lstrRecordData & larrFieldSumValue(lintRScrFieldCount)
                             End If

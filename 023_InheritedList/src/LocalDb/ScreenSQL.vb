@@ -1638,8 +1638,8 @@ Namespace LocalDb
                                     ' 5000 give 10 * 1 * 5000 / (1 * 100) = 500.
                                     strReturn =
                                         CStr(
-                                            CType(CType((intBoardLot * intNumerator * dblValue), Double) /
-                                                  CType((intDenominator * cnt2), Double), Double))
+                                            CType((intBoardLot * intNumerator * dblValue), Double) /
+                                                  CType((intDenominator * cnt2), Double))
                                 End If
                             ElseIf intExId = EX_NCDEX_VALUE Then
                                 objScript = mobjScript.GetScript(intExId, lngSecId, intMktId)
@@ -1651,8 +1651,8 @@ Namespace LocalDb
                                     ' with numerator and denominator 1 gives 50.
                                     strReturn =
                                         CStr(
-                                            CType(CType((dblValue * intNumerator), Double) /
-                                                  CType((intDenominator * cnt2), Double), Double))
+                                            CType((dblValue * intNumerator), Double) /
+                                                  CType((intDenominator * cnt2), Double))
                                 End If
                             End If
                         End If

@@ -1497,7 +1497,7 @@ Namespace LocalDb
             Dim intNumerator As Long
             Dim intDenominator As Long
 
-            Dim cnt As Integer = 100000, cnt1 As Integer = 10000, cnt2 As Integer = 100
+            Dim cnt As Integer = 100000, intTenThousand As Integer = 10000, intHundred As Integer = 100
 
             Dim blnValueExists As Boolean
             Dim dblValue As Long
@@ -1592,7 +1592,7 @@ Namespace LocalDb
                                 If Not objScript Is Nothing Then
                                     ' Example: a price of 150 with a board lot of 1000 gives 150 *
                                     ' 1000 / 10000 = 15.
-                                    strReturn = CStr((dblValue * CType(objScript, ContractBase).BoardLotQuantity) / cnt1)
+                                    strReturn = CStr((dblValue * CType(objScript, ContractBase).BoardLotQuantity) / intTenThousand)
                                 End If
                             Else
                                 If (intMktId = MKT_EQUITY_VALUE OrElse intMktId = MKT_DERIVATIVE_VALUE) Then
@@ -1607,7 +1607,7 @@ Namespace LocalDb
                                     objScript = mobjScript.GetScript(intExId, lngSecId, intMktId)
                                     If Not objScript Is Nothing Then
                                         strReturn = CStr((dblValue * CType(objScript,
-                                                                           ContractBase).BoardLotQuantity) / cnt1)
+                                                                           ContractBase).BoardLotQuantity) / intTenThousand)
                                     End If
                                 End If
                             End If
@@ -1616,14 +1616,14 @@ Namespace LocalDb
                             If (intMktId = MKT_CURRENCY_VALUE) Then
                                 objScript = mobjScript.GetScript(intExId, lngSecId, intMktId)
                                 If Not objScript Is Nothing Then
-                                    strReturn = CStr((dblValue * CType(objScript, ContractBase).BoardLotQuantity) / cnt1)
+                                    strReturn = CStr((dblValue * CType(objScript, ContractBase).BoardLotQuantity) / intTenThousand)
                                     ' Net position divides once more by 100, so the example value
                                     ' of 15 becomes 0.15.
-                                    strReturn = CStr((CType(strReturn, Double)) / cnt2)
+                                    strReturn = CStr((CType(strReturn, Double)) / intHundred)
                                 End If
                             ElseIf (intMktId = MKT_EQUITY_VALUE OrElse
                                     intMktId = MKT_DERIVATIVE_VALUE) Then
-                                strReturn = CStr((CType(dblValue, Double)) / cnt1)
+                                strReturn = CStr((CType(dblValue, Double)) / intTenThousand)
                             End If
 
                         Else
@@ -1639,7 +1639,7 @@ Namespace LocalDb
                                     strReturn =
                                         CStr(
                                             CType((intBoardLot * intNumerator * dblValue), Double) /
-                                                  CType((intDenominator * cnt2), Double))
+                                                  CType((intDenominator * intHundred), Double))
                                 End If
                             ElseIf intExId = EX_NCDEX_VALUE Then
                                 objScript = mobjScript.GetScript(intExId, lngSecId, intMktId)
@@ -1652,7 +1652,7 @@ Namespace LocalDb
                                     strReturn =
                                         CStr(
                                             CType((dblValue * intNumerator), Double) /
-                                                  CType((intDenominator * cnt2), Double))
+                                                  CType((intDenominator * intHundred), Double))
                                 End If
                             End If
                         End If

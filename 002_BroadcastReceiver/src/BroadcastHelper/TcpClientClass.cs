@@ -242,7 +242,7 @@ namespace BroadcastHelper
                 // first 204 bytes arrived in one read.
                 Stream.Read(readDateBuff, 0, readDateBuff.Length);
                 int fileType = 0;
-                string est = string.Empty;
+                string strMessage = string.Empty;
                 int index = 0;
 
 
@@ -253,10 +253,10 @@ namespace BroadcastHelper
                 index += 4;
                 // The parsed result type is not copied to FileType, so callers of the upload path
                 // always get 0 back.
-                est = Encoding.ASCII.GetString(readDateBuff, index, 200);
+                strMessage = Encoding.ASCII.GetString(readDateBuff, index, 200);
                 index += 200;
-                est = est.Replace(((char)0x00).ToString(), string.Empty);
-                Message = est;
+                strMessage = strMessage.Replace(((char)0x00).ToString(), string.Empty);
+                Message = strMessage;
             }
             catch (Exception ex)
             {
@@ -420,10 +420,10 @@ namespace BroadcastHelper
                     // The first 4 bytes give the file type: 1 saves to the TDF file, 2 to the TIB
                     // file, and 0 means no data with an error text following. Bytes past offset 4
                     // of this first read are the start of the file content.
-                    int boo = BitConverter.ToInt32(readDateBuff, 0);
-                    FileType = boo;
+                    int nFileType = BitConverter.ToInt32(readDateBuff, 0);
+                    FileType = nFileType;
 
-                    int num;
+                    int nRead;
                     string savePath = string.Empty;
 
                     // 파일 경로를 현재 프로그램이 실행되는 위치로 강제지정해준다.
@@ -433,16 +433,16 @@ namespace BroadcastHelper
 
                     // This mapping is the reverse of the upload path's FileNameType mapping (1 is
                     // TIB there, 2 is TDF here).
-                    if (boo == 1)
+                    if (nFileType == 1)
                         savePath = currentDirectory + "HLMatchInfo_TDF.FTP";
-                    else if (boo == 2)
+                    else if (nFileType == 2)
                         savePath = currentDirectory + "OfflineWarehouse_TIB.FTP";
 
 
                     {
                         // A file type other than 0, 1 or 2 leaves savePath empty, so File.Create
                         // throws and the error is logged.
-                        if (boo != 0)
+                        if (nFileType != 0)
                         {
                             using (FileStream fs = System.IO.File.Create(savePath))
                             { 
@@ -451,9 +451,9 @@ namespace BroadcastHelper
                                 // The server marks the end of the file by closing the connection;
                                 // Read returning 0 ends the loop. A stalled server with no timeout
                                 // blocks here.
-                                while ((num = Stream.Read(readDateBuff, 0, readDateBuff.Length)) > 0) 
+                                while ((nRead = Stream.Read(readDateBuff, 0, readDateBuff.Length)) > 0) 
                                 { 
-                                    fs.Write(readDateBuff, 0, num); 
+                                    fs.Write(readDateBuff, 0, nRead); 
                                   
                                 }
                                 fs.Close();
@@ -462,7 +462,7 @@ namespace BroadcastHelper
                             Message = savePath + " file transfered completed";
                         } 
                     }
-                    if (boo == 0) // OfflineWareData exception(no data case)
+                    if (nFileType == 0) // OfflineWareData exception(no data case)
                     {
                         // The error text fills at most 1024 bytes and is treated as NUL-padded
                         // ASCII.

@@ -108,7 +108,7 @@ End Class
 Public Class Script
 
     Private objScript As IScript
-    Private objT As DateTime
+    Private objTime As DateTime
 
     Public Property Script() As IScript
         Get
@@ -121,10 +121,10 @@ Public Class Script
 
     Public Property Time() As DateTime
         Get
-            Return objT
+            Return objTime
         End Get
         Set(ByVal value As DateTime)
-            objT = value
+            objTime = value
         End Set
     End Property
 

@@ -998,7 +998,7 @@ Friend Class OptionsDownloadMasters
                     lExistsSql = If(StringTable.쀉쀝() & lFields(0), StringTable.쀓())
 
                     Try
-                        lSqliteCommand.CommandText = lExistsSql.ToString
+                        lSqliteCommand.CommandText = lExistsSql
                         lCountOfTotalRows = CInt(lSqliteCommand.ExecuteScalar)
                         Try
                             If lCountOfTotalRows > 0 Then
@@ -1034,7 +1034,7 @@ Friend Class OptionsDownloadMasters
                     lExistsSql = If(StringTable.쀉뿻() & lFields(0), StringTable.쀓())
 
                     Try
-                        lSqliteCommand.CommandText = lExistsSql.ToString
+                        lSqliteCommand.CommandText = lExistsSql
                         lCountOfTotalRows = CInt(lSqliteCommand.ExecuteScalar)
                         Try
                             If lCountOfTotalRows > 0 Then
@@ -1071,7 +1071,7 @@ Friend Class OptionsDownloadMasters
                     lExistsSql = If(StringTable.쀉뿟() & lFields(0), StringTable.쀓())
 
                     Try
-                        lSqliteCommand.CommandText = lExistsSql.ToString
+                        lSqliteCommand.CommandText = lExistsSql
                         lCountOfTotalRows = CInt(lSqliteCommand.ExecuteScalar)
                         Try
                             If lCountOfTotalRows > 0 Then
@@ -1108,7 +1108,7 @@ Friend Class OptionsDownloadMasters
                     lExistsSql = If(StringTable.쀉쁐() & lFields(0), StringTable.쀓())
 
                     Try
-                        lSqliteCommand.CommandText = lExistsSql.ToString
+                        lSqliteCommand.CommandText = lExistsSql
                         lCountOfTotalRows = CInt(lSqliteCommand.ExecuteScalar)
                         Try
                             If lCountOfTotalRows > 0 Then
@@ -1145,7 +1145,7 @@ Friend Class OptionsDownloadMasters
                     lExistsSql = If(StringTable.쀉쀯() & lFields(0), StringTable.쀓())
 
                     Try
-                        lSqliteCommand.CommandText = lExistsSql.ToString
+                        lSqliteCommand.CommandText = lExistsSql
                         lCountOfTotalRows = CInt(lSqliteCommand.ExecuteScalar)
                         Try
                             If lCountOfTotalRows > 0 Then
@@ -1182,7 +1182,7 @@ Friend Class OptionsDownloadMasters
                     lExistsSql = If(StringTable.쀉뿝() & lFields(0), StringTable.쀓())
 
                     Try
-                        lSqliteCommand.CommandText = lExistsSql.ToString
+                        lSqliteCommand.CommandText = lExistsSql
                         lCountOfTotalRows = CInt(lSqliteCommand.ExecuteScalar)
                     Catch exc As Exception
                         Logger.WriteLog(StringTable.쀉뿦())
@@ -1225,7 +1225,7 @@ Friend Class OptionsDownloadMasters
                     lExistsSql = If(StringTable.쀉뿔() & lFields(0), StringTable.쀓())
 
                     Try
-                        lSqliteCommand.CommandText = lExistsSql.ToString
+                        lSqliteCommand.CommandText = lExistsSql
                         lCountOfTotalRows = CInt(lSqliteCommand.ExecuteScalar)
                         Try
                             If lCountOfTotalRows > 0 Then
@@ -1267,7 +1267,7 @@ Friend Class OptionsDownloadMasters
                     lExistsSql = If(StringTable.쀉뿑() & lFields(0), StringTable.쀓())
 
                     Try
-                        lSqliteCommand.CommandText = lExistsSql.ToString
+                        lSqliteCommand.CommandText = lExistsSql
                         lCountOfTotalRows = CInt(lSqliteCommand.ExecuteScalar)
                         Try
                             If lCountOfTotalRows > 0 Then
@@ -1307,7 +1307,7 @@ Friend Class OptionsDownloadMasters
                     lExistsSql = If(StringTable.쀉뿶() & lFields(0), StringTable.쀓())
 
                     Try
-                        lSqliteCommand.CommandText = lExistsSql.ToString
+                        lSqliteCommand.CommandText = lExistsSql
                         lCountOfTotalRows = CInt(lSqliteCommand.ExecuteScalar)
                         Try
                             If lCountOfTotalRows > 0 Then
@@ -1344,7 +1344,7 @@ Friend Class OptionsDownloadMasters
                     lExistsSql = If(StringTable.쀉쀐() & lFields(0), StringTable.쀓())
 
                     Try
-                        lSqliteCommand.CommandText = lExistsSql.ToString
+                        lSqliteCommand.CommandText = lExistsSql
                         lCountOfTotalRows = CInt(lSqliteCommand.ExecuteScalar)
                         Try
                             If lCountOfTotalRows > 0 Then
@@ -1377,7 +1377,7 @@ Friend Class OptionsDownloadMasters
                     lExistsSql = If(StringTable.쀉뿵() & lFields(0), StringTable.쀓())
 
                     Try
-                        lSqliteCommand.CommandText = lExistsSql.ToString
+                        lSqliteCommand.CommandText = lExistsSql
                         lCountOfTotalRows = CInt(lSqliteCommand.ExecuteScalar)
                         Try
                             If lCountOfTotalRows > 0 Then

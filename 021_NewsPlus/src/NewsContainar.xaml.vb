@@ -128,7 +128,7 @@ Public Class NewsContainar
                     Else
                         desp = ""
                     End If
-                    Dim lobjNewsItem As New NewsItem(feed.Items(l).Title.Text, feed.Items(l).Links(0).Uri.ToString().Trim, desp.ToString(), feed.Items(l).PublishDate.DateTime)
+                    Dim lobjNewsItem As New NewsItem(feed.Items(l).Title.Text, feed.Items(l).Links(0).Uri.ToString().Trim, desp, feed.Items(l).PublishDate.DateTime)
                     ' Live feed items carry no read or recency state, so they always get brush 2.
                     lobjNewsItem.SetBrush(2)
                     Me.mobjNewsItems.Add(lobjNewsItem)

@@ -66,7 +66,7 @@ Partial Public Class NewsContainerVerti
 
                     ' The first link is the item URL; an item with no title or link is skipped
                     ' above.
-                    Dim lobjItem As New NewsItem(feed.Items(lintRow).Title.Text, feed.Items(lintRow).Links(0).Uri.ToString().Trim(), lstrDescription.ToString(), feed.Items(lintRow).PublishDate.DateTime)
+                    Dim lobjItem As New NewsItem(feed.Items(lintRow).Title.Text, feed.Items(lintRow).Links(0).Uri.ToString().Trim(), lstrDescription, feed.Items(lintRow).PublishDate.DateTime)
                     ' Feed items always get brush 2 and are never marked read.
                     lobjItem.SetBrush(2)
                     mobjNewsItems.Add(lobjItem)

@@ -767,7 +767,7 @@ Public Class MarginPosition
             Try
                 mstrSQLSelect = SelectRecord & TABLE_MARGIN_POSITIONS & " WHERE " & MarginPositionBean.f_Id & "=@MPId"
                 objCmdForInsert = pobjConnection.CreateCommand
-                objCmdForInsert.CommandText = mstrSQLSelect.ToString
+                objCmdForInsert.CommandText = mstrSQLSelect
                 objCmdForInsert.Parameters.AddWithValue("@MPId", mstrMarginPositionStream(g.MPID).Trim)
                 mobjReader = objCmdForInsert.ExecuteReader
             Catch ExpRead As Exception

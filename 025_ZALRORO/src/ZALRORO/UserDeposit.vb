@@ -363,7 +363,7 @@ Public Class UserDeposit
 
                         mobjSqlCommand = pobjConnection.CreateCommand
                         mobjSqlCommand.Transaction = mobjSqlTransaction
-                        mobjSqlCommand.CommandText = mstrQuery.ToString
+                        mobjSqlCommand.CommandText = mstrQuery
                         mobjSqlCommand.Parameters.AddWithValue("@Id", marrUDData(eUDS.UDID))
                         mobjReader = mobjSqlCommand.ExecuteReader()
 

@@ -383,10 +383,10 @@ Public Class frmContractZALVITROCurrency
     Public Sub ShowContracts(ByVal pstrSymbol As String, ByVal pstrInstrument As String, ByVal pstrExpiryDate As String, ByVal pstrOptionType As String, ByVal plngToken As Long, ByVal pIs_USECurrency As Long)
         Try
             Is_USECurrency = CStr(pIs_USECurrency)
-            txtSymbol.Text = CType(pstrSymbol, String)
-            txtInstrumentName.Text = CType(pstrInstrument, String)
-            ctlExpiryDate.ExpiryDate = CType(pstrExpiryDate, String)
-            txtOptionType.Text = CType(pstrOptionType, String)
+            txtSymbol.Text = pstrSymbol
+            txtInstrumentName.Text = pstrInstrument
+            ctlExpiryDate.ExpiryDate = pstrExpiryDate
+            txtOptionType.Text = pstrOptionType
             ' A token of 0 means no token filter, so an empty value is sent.
             If plngToken = 0 Then
                 txtToken.Text = Constants.General.EMPTY_STRING

@@ -365,7 +365,7 @@ Partial Public Class frmSearchContracts
         Dim lngExchangeId As Integer = CInt(mobjBusinessLogic.EMS.GetExchangeId(cboExchange.Text))
         Dim lngMarketId As Integer = CInt(mobjBusinessLogic.EMS.GetMarketId(cboMarket.Text))
         ' The weekly option shows only for ZALVITRO derivatives, and not with CONTRACT_ALL.
-        If (cboContractType.Text.Trim <> Constants.General.CONTRACT_ALL AndAlso CInt(lngExchangeId) = Constants.General.EX_ZALVITRO_VALUE AndAlso CInt(lngMarketId) = Constants.General.MKT_DERIVATIVE_VALUE) Then
+        If (cboContractType.Text.Trim <> Constants.General.CONTRACT_ALL AndAlso lngExchangeId = Constants.General.EX_ZALVITRO_VALUE AndAlso lngMarketId = Constants.General.MKT_DERIVATIVE_VALUE) Then
             chkWeekly.Visible = True
         Else
             chkWeekly.Visible = False

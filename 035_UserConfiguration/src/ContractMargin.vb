@@ -1016,8 +1016,8 @@ Public Class ContractMargin
             If Not mobjCallingForm Is Nothing Then
                 mFrmParent.Close()
                 ' The caller is shown again only when its direct base type matches TYPE_FORM.
-                If CType(mobjCallingForm, Form).GetType.BaseType.FullName = TYPE_FORM Then
-                    CType(mobjCallingForm, Form).Visible = True
+                If mobjCallingForm.GetType.BaseType.FullName = TYPE_FORM Then
+                    mobjCallingForm.Visible = True
                     If Not mobjListContractMargin Is Nothing Then mobjListContractMargin.DoRefresh = True
                 End If
             Else
@@ -1037,8 +1037,8 @@ Public Class ContractMargin
         Me.EmptyItems(Me.Controls)
         If Not mobjCallingForm Is Nothing Then
             If Not mFrmParent Is Nothing Then mFrmParent.Close()
-            If CType(mobjCallingForm, Form).GetType.BaseType.FullName = TYPE_FORM Then
-                CType(mobjCallingForm, Form).Visible = True
+            If mobjCallingForm.GetType.BaseType.FullName = TYPE_FORM Then
+                mobjCallingForm.Visible = True
             End If
         Else
             If Not mobjListContractMargin Is Nothing Then

@@ -118,7 +118,7 @@ Public Class DealerCertificate : Inherits GUI.cmpUserControl
                 Dim stDateSpect As String = DateDiff(DateInterval.Second, CDate(strValue1), dtpUCECertificateExpiryDate.Value.Date)
                 objRecordHelper.setFieldByName(Constants.General.ROW_DATA_START, objControl.Name.ToString.Substring(3), stDateSpect)
             ElseIf objControl.GetType.ToString = Constants.General.TYPE_CHECK_BOX Then
-                If CType(CType(objControl, Control), CheckBox).Checked Then
+                If CType(objControl, CheckBox).Checked Then
                     objRecordHelper.setFieldByName(Constants.General.ROW_DATA_START, objControl.Name.ToString.Substring(3), Constants.General.TRUE_VALUE)
                 Else
                     objRecordHelper.setFieldByName(Constants.General.ROW_DATA_START, objControl.Name.ToString.Substring(3), Constants.General.FALSE_VALUE)

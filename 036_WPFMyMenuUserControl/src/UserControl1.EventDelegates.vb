@@ -339,9 +339,8 @@ Partial Friend NotInheritable Class MySettings
     Public Shared ReadOnly Property [Default]() As MySettings
         Get
             ' This always returns the same object. A change made through Default is therefore seen
-            ' by every other caller in the process, even before it is saved. The CType only
-            ' restates the field's own type.
-            Return CType(defaultInstance, MySettings)
+            ' by every other caller in the process, even before it is saved.
+            Return defaultInstance
         End Get
     End Property
 End Class

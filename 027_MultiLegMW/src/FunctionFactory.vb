@@ -228,26 +228,18 @@ Public Class FunctionFactory
     End Function
     Private Shared Function Calculate(ByRef pobjOperand1 As Element, ByRef pobjOperand2 As Element, _
                         ByRef pobjEvaluationContext As EvaluationContext) As Element
-        Dim obj As Element = Nothing
-
-        Return obj
+        Return Nothing
     End Function
     Private Shared Function Calculate(ByRef pobjOperand1 As Element, ByRef pobjOperand2 As Element, _
                     ByRef pobjOperand3 As Element, ByRef pobjEvaluationContext As EvaluationContext) As Element
-        Dim obj As Element = Nothing
-
-        Return obj
+        Return Nothing
     End Function
     Private Shared Function Calculate(ByRef pobjOperand1 As Element, _
                         ByRef pobjOperand2 As Element) As Element
-        Dim obj As Element = Nothing
-
-        Return obj
+        Return Nothing
     End Function
     Private Shared Function Calculate(ByRef pobjOperand1 As Element, _
                     ByRef pobjOperand2 As Element, ByRef pobjOperand3 As Element) As Element
-        Dim obj As Element = Nothing
-
-        Return obj
+        Return Nothing
     End Function
 End Class

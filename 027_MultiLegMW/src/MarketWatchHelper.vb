@@ -1674,11 +1674,9 @@ Public Class MarketWatchHelper
     End Sub
     Public Function getPrice(ByVal PintExchange As Integer, ByVal PintMarket As Integer, ByVal PintToken As Integer, ByVal pblnIsBuy As Boolean) As Double
         Dim lstrScripKey As String
-        Dim ldblPrice As Double = 0.0
         ' Key is "exchange^market^token", for example 1, 2, 345 give "1^2^345".
         lstrScripKey = PintExchange & GetDictionaryValueByKey(keys.KEY_SLASH) & PintMarket & GetDictionaryValueByKey(keys.KEY_SLASH) & PintToken
-        ldblPrice = getPrice(lstrScripKey, pblnIsBuy)
-        Return ldblPrice
+        Return getPrice(lstrScripKey, pblnIsBuy)
     End Function
     ''' <summary>
     ''' Given a key this function returns the price 
@@ -1728,10 +1726,8 @@ Public Class MarketWatchHelper
     ''' <remarks></remarks>
     Public Function getQuantity(ByVal PintExchange As Integer, ByVal PintMarket As Integer, ByVal PintToken As Integer, ByVal pblnIsBuy As Boolean) As Integer
         Dim lstrScripKey As String
-        Dim lintQuantity As Integer = 0
         lstrScripKey = PintExchange & GetDictionaryValueByKey(keys.KEY_SLASH) & PintMarket & GetDictionaryValueByKey(keys.KEY_SLASH) & PintToken
-        lintQuantity = getQuantity(lstrScripKey, pblnIsBuy)
-        Return lintQuantity
+        Return getQuantity(lstrScripKey, pblnIsBuy)
     End Function
 
     ''' <summary>

@@ -834,15 +834,13 @@ Public Class ContractMargin
     ''' </summary>
     Public Function NumberOfDecimalPlaces(ByVal number As Double) As Integer
         Dim str As String
-        Dim iNumberOfDecimalPlaces As Integer
         Dim iPosition As Integer
         str = number.ToString(CultureInfo.InvariantCulture)
         iPosition = str.IndexOf(NUMBER_SEPERATOR)
         If iPosition = -1 Then
             Return 0
         End If
-        iNumberOfDecimalPlaces = str.Substring(iPosition + 1).Length
-        Return iNumberOfDecimalPlaces
+        Return str.Substring(iPosition + 1).Length
     End Function
 
     Private Sub btnSave_Click(ByVal Sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click

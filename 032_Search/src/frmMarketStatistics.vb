@@ -768,11 +768,11 @@ Public Class frmMarketStatistics
             ' Changing the instrument type narrows the symbol choices. The expiry list is not
             ' refreshed until the symbol changes.
             txtSymbol.ChoiceswithBlank = mobjBusinessLogic.ScriptDetails.GetScriptSymbols(mobjBusinessLogic.EMS.GetExchangeId(cboExchange.Text), _
-                                    mobjBusinessLogic.EMS.GetMarketId(cboMarket.Text), CType(cboInstType.Text, String), _
+                                    mobjBusinessLogic.EMS.GetMarketId(cboMarket.Text), cboInstType.Text, _
                                     EMPTY_STRING, False, False, EMPTY_STRING, EMPTY_STRING)
         Else
             txtSymbol.ChoiceswithBlank = mobjSQLServer.GetScriptSymbols(mobjBusinessLogic.EMS.GetExchangeId(cboExchange.Text), _
-                                    mobjBusinessLogic.EMS.GetMarketId(cboMarket.Text), CType(cboInstType.Text, String), _
+                                    mobjBusinessLogic.EMS.GetMarketId(cboMarket.Text), cboInstType.Text, _
                                     EMPTY_STRING, False, False)
         End If
 

@@ -184,7 +184,7 @@ Public Class frmContractZALVITRO
         Dim idParameterName(7), idParameterValue(7), faultCode As String
         Dim objScriptDetailsRecordHelper As RecordSplitter.RecordHelper
         Dim strResponse As String
-        faultCode = CType(cstrEmpty, String)
+        faultCode = cstrEmpty
         Me.Cursor = Cursors.WaitCursor
         ' CLEAR LISTVIEW
         lstContract.Items.Clear()

@@ -624,7 +624,7 @@ Public Class MarketWatchHelper
                     If lobjRowData.PositionOnScreen = 0 Then
                         lobjRowData.PositionOnScreen = intRowCounter
                     End If
-                    lobjRowData.YPosition = (intRowCounter * 20)
+                    lobjRowData.YPosition = (intRowCounter * MWRow.HEIGHT)
                     mobjMWRows(intRowCounter) = lobjRowData
 
                     pintRecordpointer += 1

@@ -16,10 +16,10 @@ Public Class MWRow
     ''' </summary>
     Private Const MAX_DATA_IN_LEG As Integer = 6
     Private intPositionOnScreen As Integer
-    Private mStrYPosition As Integer
+    Private mintYPosition As Integer
     Private mstrKeysTEM() As String
     Private marrintTokens() As Integer
-    Private marrlngIDs() As Integer
+    Private marrintIDs() As Integer
     Private marrintRowStates() As Integer
     Private mobjRowDataHash As Hashtable
     Private mobjFormulaContext As EvaluationContext
@@ -48,17 +48,17 @@ Public Class MWRow
         Get
             Return intPositionOnScreen
         End Get
-        Set(ByVal strData As Integer)
-            intPositionOnScreen = strData
+        Set(ByVal Value As Integer)
+            intPositionOnScreen = Value
         End Set
     End Property
 
     Public Property YPosition() As Integer
         Get
-            Return mStrYPosition
+            Return mintYPosition
         End Get
         Set(ByVal Value As Integer)
-            mStrYPosition = Value
+            mintYPosition = Value
         End Set
     End Property
     Public Property KeysTEM() As String()
@@ -79,10 +79,10 @@ Public Class MWRow
     End Property
     Public Property IDs() As Integer()
         Get
-            Return marrlngIDs
+            Return marrintIDs
         End Get
         Set(ByVal Value As Integer())
-            marrlngIDs = Value
+            marrintIDs = Value
         End Set
     End Property
 
@@ -122,12 +122,12 @@ Public Class MWRow
             lintMaxLegs = CInt((parrstrRow.Length / MAX_DATA_IN_LEG) - 1)
             ReDim mstrKeysTEM(lintMaxLegs)
             ReDim marrintTokens(lintMaxLegs)
-            ReDim marrlngIDs(lintMaxLegs)
+            ReDim marrintIDs(lintMaxLegs)
             ReDim marrintRowStates(lintMaxLegs)
 
             Dim lintStartCount As Integer = 0
             For i As Integer = 0 To lintMaxLegs
-                marrlngIDs(i) = CInt(parrstrRow(MWROW_FIELDS.Id + lintStartCount))
+                marrintIDs(i) = CInt(parrstrRow(MWROW_FIELDS.Id + lintStartCount))
                 marrintTokens(i) = CInt(parrstrRow(MWROW_FIELDS.Token + lintStartCount))
                 mstrKeysTEM(i) = parrstrRow(MWROW_FIELDS.Token + lintStartCount) & General.DATA_DELIMITER & parrstrRow(MWROW_FIELDS.Exchange + lintStartCount) & General.DATA_DELIMITER & parrstrRow(MWROW_FIELDS.Market + lintStartCount)
                 marrintRowStates(i) = CInt(parrstrRow(MWROW_FIELDS.Rowstate + lintStartCount))

@@ -7,46 +7,46 @@ Public Class OptionCalculator
 
     Public StrikePrice As Double
 
-    Private mintIntrestRate As Double
+    Private mdblIntrestRate As Double
     Public Property IntrestRate() As Double
         Get
-            Return mintIntrestRate
+            Return mdblIntrestRate
         End Get
         Set(ByVal value As Double)
             ' Stores a percentage as a fraction, e.g. 6.5 becomes 0.065. Reading it and setting it
             ' back divides again.
-            mintIntrestRate = value / 100
+            mdblIntrestRate = value / 100
         End Set
     End Property
 
-    Private mintVolatility As Double
+    Private mdblVolatility As Double
     Public Property Volatility() As Double
         Get
-            Return mintVolatility
+            Return mdblVolatility
         End Get
         Set(ByVal value As Double)
-            mintVolatility = value / 100
+            mdblVolatility = value / 100
         End Set
     End Property
 
-    Private mintDividentYield As Double
+    Private mdblDividentYield As Double
     Public Property DividentYield() As Double
         Get
-            Return mintDividentYield
+            Return mdblDividentYield
         End Get
         Set(ByVal value As Double)
-            mintDividentYield = value / 100
+            mdblDividentYield = value / 100
         End Set
     End Property
 
-    Private mblnTimeToExpiry As Double
+    Private mdblTimeToExpiry As Double
     Public Property TimeToExpiry() As Double
         Get
-            Return mblnTimeToExpiry
+            Return mdblTimeToExpiry
         End Get
         Set(ByVal value As Double)
             ' Converts days to years on a 365-day basis, e.g. 73 becomes 0.2.
-            mblnTimeToExpiry = value / 365
+            mdblTimeToExpiry = value / 365
         End Set
     End Property
 

@@ -225,32 +225,32 @@ Public Class Evaluator
     Private Shared Function getFunctionContent(ByVal pstrExpr As String, ByVal pstrFuncSeparators As String) As String()
         Dim lintCount As Integer
         Dim lchr As Char
-        Dim lblnStartReadingString As Integer
+        Dim lintElementStart As Integer
         Dim lstrElement As String
         Dim lstrElements As String()
         Dim lstrData As ArrayList
 
         lstrData = New ArrayList
-        lblnStartReadingString = 0
+        lintElementStart = 0
 
         For lintCount = 0 To pstrExpr.Length - 1
             lchr = pstrExpr.Chars(lintCount)
             If pstrFuncSeparators.IndexOf(lchr) >= 0 Then
                 ' Skips the empty span between adjacent separators, so no empty tokens are
                 ' produced.
-                If lblnStartReadingString < lintCount Then
-                    lstrElement = pstrExpr.Substring(lblnStartReadingString, lintCount - lblnStartReadingString)
+                If lintElementStart < lintCount Then
+                    lstrElement = pstrExpr.Substring(lintElementStart, lintCount - lintElementStart)
                     lstrData.Add(lstrElement)
                 End If
-                lblnStartReadingString = lintCount + 1
+                lintElementStart = lintCount + 1
                 lstrElement = New String(lchr, 1)
                 lstrData.Add(lstrElement)
             End If
         Next
 
         ' Adds any text after the last separator.
-        If lblnStartReadingString < pstrExpr.Length Then
-            lstrElement = pstrExpr.Substring(lblnStartReadingString, pstrExpr.Length - lblnStartReadingString)
+        If lintElementStart < pstrExpr.Length Then
+            lstrElement = pstrExpr.Substring(lintElementStart, pstrExpr.Length - lintElementStart)
             lstrData.Add(lstrElement)
         End If
 

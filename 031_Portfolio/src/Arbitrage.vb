@@ -427,7 +427,7 @@ Public Class ArbitrageTransaction
     Dim mintATID As Integer
     Dim mintATPrimaryPortfolioID As Integer
     Dim mintATSecondaryPortfolioID As Integer
-    Dim mintATAmount As Double
+    Dim mdblATAmount As Double
     Dim mintATLotSize As Integer
 
     Private Const Tokens As String = "Tokens"
@@ -439,12 +439,12 @@ Public Class ArbitrageTransaction
     Public Sub New(ByVal pintATID As Integer, _
                   ByVal pintATPrimaryPortfolioID As Integer, _
                   ByVal pintATSecondaryPortfolioID As Integer, _
-                  ByVal pintATAmount As Double, _
+                  ByVal pdblATAmount As Double, _
                   ByVal pintATLotSize As Integer)
         mintATID = pintATID
         mintATPrimaryPortfolioID = pintATPrimaryPortfolioID
         mintATSecondaryPortfolioID = pintATSecondaryPortfolioID
-        mintATAmount = pintATAmount
+        mdblATAmount = pdblATAmount
         mintATLotSize = pintATLotSize
     End Sub
 

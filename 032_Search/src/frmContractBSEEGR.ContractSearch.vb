@@ -270,11 +270,11 @@ Partial Public Class frmContractBSEEGR
         End Try
     End Sub
 
-    Public Sub ShowContracts(ByVal pstrSymbol As String, ByVal glngCMToken As String, ByVal pstrExchange As String)
+    Public Sub ShowContracts(ByVal pstrSymbol As String, ByVal pstrCMToken As String, ByVal pstrExchange As String)
         Try
             ' CLng throws on a non-numeric token. The Catch below logs it, and nothing is loaded.
-            mlngCMToken = CLng(glngCMToken)
-            mlngCMToken = CLng(glngCMToken)
+            mlngCMToken = CLng(pstrCMToken)
+            mlngCMToken = CLng(pstrCMToken)
             'Populate with the contracts
             If mLoadContracts() Then
                 ' This runs only when mLoadContracts returned True, so moDSHelper holds the record

@@ -117,7 +117,7 @@ Public Class frmContractZALVITRO
         Dim strExpiryDate As String
         Dim strStrikePrice As String
         Dim strOptionStyle As String
-        Dim lngId As String
+        Dim strId As String
         Dim iRowIndex As Integer
         lstContract.SuspendLayout()
         lstContract.Items.Clear()
@@ -129,7 +129,7 @@ Public Class frmContractZALVITRO
             If pobjRecordHelper.numberOfRecords > Constants.General.ROW_DATA_START Then
                 For iRowIndex = Constants.General.ROW_DATA_START To pobjRecordHelper.numberOfRecords - 1
                     'TO ADD DATA
-                    lngId = pobjRecordHelper.getFieldByName(iRowIndex, Constants.ZALVITROContractBean.f_Id)
+                    strId = pobjRecordHelper.getFieldByName(iRowIndex, Constants.ZALVITROContractBean.f_Id)
                     strToken = pobjRecordHelper.getFieldByName(iRowIndex, Constants.ZALVITROContractBean.f_Token)
                     strInstrumentType = pobjRecordHelper.getFieldByName(iRowIndex, Constants.ZALVITROContractBean.f_InstrumentType)
                     strSeriesCode = pobjRecordHelper.getFieldByName(iRowIndex, Constants.ZALVITROContractBean.f_SeriesCode)
@@ -138,7 +138,7 @@ Public Class frmContractZALVITRO
                     strOptionStyle = pobjRecordHelper.getFieldByName(iRowIndex, Constants.ZALVITROContractBean.f_OptionStyle)
                     ' The constructor takes series code before instrument type and token last,
                     ' which is not the order the fields are read in.
-                    lstContract.Items.Add(New Common.ContractListViewItem(lngId, strSeriesCode, strInstrumentType, strExpiryDate, strStrikePrice, strOptionStyle, strToken))
+                    lstContract.Items.Add(New Common.ContractListViewItem(strId, strSeriesCode, strInstrumentType, strExpiryDate, strStrikePrice, strOptionStyle, strToken))
                 Next
             End If
             lstContract.ResumeLayout()

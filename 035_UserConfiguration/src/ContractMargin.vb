@@ -368,7 +368,7 @@ Public Class ContractMargin
         mstrExchange = Me.mobjRecordHelper.getFieldByName(ROW_DATA_START, ContractMarginBean.f_ExId)
         ' This must run after DisplayCodeNames, since it reads the combos and text boxes that
         ' method fills.
-        Me.ctlContractSelector.SetExchangeMarket(Me.mobjUtilityEMS.GetExchangeId(CType(Me.cboCMEXID, cmpCombobox).Text), Me.mobjUtilityEMS.GetMarketId(CType(Me.cboCMMarketId, cmpCombobox).Text), EMPTY_STRING)
+        Me.ctlContractSelector.SetExchangeMarket(Me.mobjUtilityEMS.GetExchangeId(Me.cboCMEXID.Text), Me.mobjUtilityEMS.GetMarketId(Me.cboCMMarketId.Text), EMPTY_STRING)
         Me.ctlContractSelector.InstrumentName = Me.txtCMInstrumentName.Text
         ' Outside cash equity the stored symbol belongs to the selector, so the symbol box is
         ' emptied.
@@ -379,7 +379,7 @@ Public Class ContractMargin
         Me.ctlContractSelector.ExpiryDates = mobjUtilityScript.FetchScriptExpiryDates(mstrExchange, EMPTY_STRING)
         If Me.txtCMExpiryDate.Text.Trim.Length > 0 Then
             Me.ctlContractSelector.ExpiryDate = mobjUtilityScript.GetStringExpiryDate(mstrExchange, _
-            CType(Me.txtCMExpiryDate.Text, Long), Me.mobjUtilityEMS.GetMarketId(CType(Me.cboCMMarketId, cmpCombobox).Text()))
+            CType(Me.txtCMExpiryDate.Text, Long), Me.mobjUtilityEMS.GetMarketId(Me.cboCMMarketId.Text()))
         Else
             Me.ctlContractSelector.ExpiryDate = EMPTY_STRING
         End If
@@ -848,7 +848,7 @@ Public Class ContractMargin
         Dim mstrData As String
         Dim mcolNames As String()
         Dim mcolValues As String()
-        Dim mstrMarket As String = Me.mobjUtilityEMS.GetMarketId(CType(Me.cboCMMarketId, cmpCombobox).Text)
+        Dim mstrMarket As String = Me.mobjUtilityEMS.GetMarketId(Me.cboCMMarketId.Text)
         Dim mstrSegmentId As String = Me.mobjUtilityEMS.GetSegmentId(CType(Me.cboCMSegmentId, cmpCombobox))
 
         ' Index 0 is the user level, because SetIdToString adds the user item first. A user
@@ -915,7 +915,7 @@ Public Class ContractMargin
 
                 ' The expiry is stored in its long form. DisplayInformation converts it back
                 ' for display.
-                Me.txtCMExpiryDate.Text = mobjUtilityScript.GetLongExpiryDateForScript(mobjUtilityEMS.GetExchangeId(CType(Me.cboCMEXID, cmpCombobox).Text), Me.ctlContractSelector.ExpiryDate, Me.mobjUtilityEMS.GetMarketId(CType(Me.cboCMMarketId, cmpCombobox).Text))
+                Me.txtCMExpiryDate.Text = mobjUtilityScript.GetLongExpiryDateForScript(mobjUtilityEMS.GetExchangeId(Me.cboCMEXID.Text), Me.ctlContractSelector.ExpiryDate, Me.mobjUtilityEMS.GetMarketId(Me.cboCMMarketId.Text))
 
                 Me.txtCMInstrumentName.Text = Me.ctlContractSelector.InstrumentName
                 ' The selector's NO_VAL strike is stored as empty.
@@ -937,12 +937,12 @@ Public Class ContractMargin
             Me.txtCMStrikePrice.Text = EMPTY_STRING
             Me.txtCMOptionType.Text = EMPTY_STRING
         End If
-        If CType(Me.cboCMMarketId, cmpCombobox).Text.Trim.Length = 0 _
-        OrElse CType(Me.cboCMMarketId, cmpCombobox).Text.Trim = MyComboBoxDefaultText Then
-            CType(Me.cboCMMarketId, cmpCombobox).Text = Me.mobjUtilityEMS.GetMarketString(Me.mobjUtilityEMS.GetMarketIDBasedOnSegmentNInstrumentName(mstrSegmentId, Me.ctlContractSelector.InstrumentName))
+        If Me.cboCMMarketId.Text.Trim.Length = 0 _
+        OrElse Me.cboCMMarketId.Text.Trim = MyComboBoxDefaultText Then
+            Me.cboCMMarketId.Text = Me.mobjUtilityEMS.GetMarketString(Me.mobjUtilityEMS.GetMarketIDBasedOnSegmentNInstrumentName(mstrSegmentId, Me.ctlContractSelector.InstrumentName))
         End If
         If CDbl(mstrSegmentId) <> -1 Then
-            CType(Me.cboCMSegmentId, cmpCombobox).Text = Me.mobjUtilityEMS.GetSegmentString(mstrSegmentId)
+            Me.cboCMSegmentId.Text = Me.mobjUtilityEMS.GetSegmentString(mstrSegmentId)
         End If
 
         ' Blank values become 0 before validation, including the hidden special and lien

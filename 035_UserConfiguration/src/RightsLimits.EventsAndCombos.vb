@@ -391,7 +391,7 @@ Partial Public Class RightsLimits
                 cmbInstrtype.Items.Remove(CTGRY_COMMODITIES)
             End If
 
-            SetupUIEMS(CType(cmbExchange, GUI.cmpCombobox), CType(cmbMarket, GUI.cmpCombobox), CType(cmbProductType, GUI.cmpCombobox), lstSeries)
+            SetupUIEMS(cmbExchange, cmbMarket, cmbProductType, lstSeries)
 
             AddHandler txtAutoTickNo.KeyPress, AddressOf TextBox_Numeric_KeyPress
             Dim colControls As Control.ControlCollection = Controls

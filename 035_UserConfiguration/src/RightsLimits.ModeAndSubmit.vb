@@ -102,7 +102,7 @@ Partial Public Class RightsLimits
         If Not strCurrentMode = Constants.General.ADD_MODE Then
 
             strSplitArr(0) = Constants.RightsLimits.RLID
-            strContent(0) = CStr(strCurrentMode)
+            strContent(0) = strCurrentMode
 
             ' If the call throws, the message is shown and the screen is closed the same way as
             ' cancel, so nothing is loaded over an empty response.

@@ -126,16 +126,16 @@ Partial Public Class RightsLimits
     End Property
 
     Private Sub SetTextCase()
-        CType(txtrl_staff_symbol_name, TextBox).CharacterCasing = CharacterCasing.Upper
+        txtrl_staff_symbol_name.CharacterCasing = CharacterCasing.Upper
         CType(txtrl_symbol, TextBoxBase).MaxLength = 10
-        CType(cboRLValidTill, ComboBox).MaxLength = 2
+        cboRLValidTill.MaxLength = 2
         CType(txtrl_staff_symbol_name, TextBoxBase).MaxLength = 8
         CType(txtrl_base_customer, TextBoxBase).MaxLength = 2
         CType(txtrl_branch_number, TextBoxBase).MaxLength = 30
         CType(txtrlFixField, TextBoxBase).MaxLength = 254
-        CType(cbolevel2mkt, ComboBox).DropDownStyle = ComboBoxStyle.DropDownList
-        CType(cboNetAmount, ComboBox).DropDownStyle = ComboBoxStyle.DropDownList
-        CType(cboNetQty, ComboBox).DropDownStyle = ComboBoxStyle.DropDownList
+        cbolevel2mkt.DropDownStyle = ComboBoxStyle.DropDownList
+        cboNetAmount.DropDownStyle = ComboBoxStyle.DropDownList
+        cboNetQty.DropDownStyle = ComboBoxStyle.DropDownList
 
         ' Only controls tagged AMOUNT_TAG are scaled by AMOUNT_FACTOR on load and save.
         ' NUMERIC_TAG fields are copied unscaled.

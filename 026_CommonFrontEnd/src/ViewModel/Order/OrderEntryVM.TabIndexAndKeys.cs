@@ -196,16 +196,16 @@ namespace CommonFrontEnd.ViewModel.Order
 			{
 				if (DefaultFocusControlName == b.wn.싉싾())
 				{
-					orderEntryWindow?.쌇슳.Focus();
+					orderEntryWindow?.txtEquityDebtScripId.Focus();
 					IsEquityDebtScripIdFocus = true;
 				}
 				else if (DefaultFocusControlName == b.wn.쌋싄())
 				{
 					// The code box is focused only when not already focused, so the call is not
 					// repeated on a box that has focus.
-					if (orderEntryWindow != null && !orderEntryWindow.쌇싕.IsFocused)
+					if (orderEntryWindow != null && !orderEntryWindow.txtEquityDebtScripCode.IsFocused)
 					{
-						orderEntryWindow?.쌇싕.Focus();
+						orderEntryWindow?.txtEquityDebtScripCode.Focus();
 					}
 					IsEquityDebtScripCodeFocus = true;
 				}
@@ -224,12 +224,12 @@ namespace CommonFrontEnd.ViewModel.Order
 			{
 				if (DefaultFocusControlName == b.wn.싉싾())
 				{
-					orderEntryWindow?.쌇슳.Focus();
+					orderEntryWindow?.txtEquityDebtScripId.Focus();
 					IsEquityDebtScripIdFocus = true;
 				}
 				else if (DefaultFocusControlName == b.wn.쌋싄())
 				{
-					orderEntryWindow?.쌇싕.Focus();
+					orderEntryWindow?.txtEquityDebtScripCode.Focus();
 					IsEquityDebtScripCodeFocus = true;
 				}
 				else if (DefaultFocusControlName == b.wn.슯싹())
@@ -247,12 +247,12 @@ namespace CommonFrontEnd.ViewModel.Order
 			{
 				if (DefaultFocusControlName == b.wn.싉싾())
 				{
-					orderEntryWindow?.쌇싱.Focus();
+					orderEntryWindow?.txtCurDerScripId.Focus();
 					IsCurDerScripIdFocus = true;
 				}
 				else if (DefaultFocusControlName == b.wn.쌋싄())
 				{
-					orderEntryWindow?.쌇싳.Focus();
+					orderEntryWindow?.txtCurDerScripCode.Focus();
 					IsCurDerScripCodeFocus = true;
 				}
 				else if (DefaultFocusControlName == b.wn.슯싹())
@@ -270,12 +270,12 @@ namespace CommonFrontEnd.ViewModel.Order
 			{
 				if (DefaultFocusControlName == b.wn.싉싾())
 				{
-					orderEntryWindow?.쌇싱.Focus();
+					orderEntryWindow?.txtCurDerScripId.Focus();
 					IsCurDerScripIdFocus = true;
 				}
 				else if (DefaultFocusControlName == b.wn.쌋싄())
 				{
-					orderEntryWindow?.쌇싳.Focus();
+					orderEntryWindow?.txtCurDerScripCode.Focus();
 					IsCurDerScripCodeFocus = true;
 				}
 				else if (DefaultFocusControlName == b.wn.슯싹())
@@ -293,12 +293,12 @@ namespace CommonFrontEnd.ViewModel.Order
 			{
 				if (DefaultFocusControlName == b.wn.싉싾())
 				{
-					orderEntryWindow?.쌇싱.Focus();
+					orderEntryWindow?.txtCurDerScripId.Focus();
 					IsCurDerScripIdFocus = true;
 				}
 				else if (DefaultFocusControlName == b.wn.쌋싄())
 				{
-					orderEntryWindow?.쌇싳.Focus();
+					orderEntryWindow?.txtCurDerScripCode.Focus();
 					IsCurDerScripCodeFocus = true;
 				}
 				else if (DefaultFocusControlName == b.wn.슯싹())
@@ -316,12 +316,12 @@ namespace CommonFrontEnd.ViewModel.Order
 			{
 				if (DefaultFocusControlName == b.wn.싉싾())
 				{
-					orderEntryWindow?.쌇슳.Focus();
+					orderEntryWindow?.txtEquityDebtScripId.Focus();
 					IsEquityDebtScripIdFocus = true;
 				}
 				else if (DefaultFocusControlName == b.wn.쌋싄())
 				{
-					orderEntryWindow?.쌇싕.Focus();
+					orderEntryWindow?.txtEquityDebtScripCode.Focus();
 					IsEquityDebtScripCodeFocus = true;
 				}
 				else if (DefaultFocusControlName == b.wn.슯싹())
@@ -337,7 +337,7 @@ namespace CommonFrontEnd.ViewModel.Order
 			}
 			else if (DefaultFocusControlName == b.wn.싉싾())
 			{
-				orderEntryWindow?.쌇슳.Focus();
+				orderEntryWindow?.txtEquityDebtScripId.Focus();
 				IsEquityDebtScripIdFocus = true;
 			}
 		}

@@ -107,24 +107,24 @@ namespace CommonFrontEnd.ViewModel.Order
 			}
 			// The second box is handled independently of the first, so focus alone decides which
 			// box is stepped.
-			if (!orderEntryWindow.쌇싗.IsFocused)
+			if (!orderEntryWindow.txtOrderRate.IsFocused)
 			{
 				return;
 			}
 			string error2 = string.Empty;
 			ErrorMsg = string.Empty;
-			CommonFrontEnd.Common.Validations.ValidatePrice1(Convert.ToString(scripCode), orderEntryWindow.쌇싗.Text, ref error2, ref messageCategory, 'R');
+			CommonFrontEnd.Common.Validations.ValidatePrice1(Convert.ToString(scripCode), orderEntryWindow.txtOrderRate.Text, ref error2, ref messageCategory, 'R');
 			if (error2 != string.Empty)
 			{
 				ErrorMsg = error2;
 			}
 			else if (Convert.ToString(parameter) == b.wn.쌆쌕())
 			{
-				orderEntryWindow.쌇싗.Text = CommonFrontEnd.Common.CommonFunctions.RateKeyFunction(orderEntryWindow.쌇싗.Text, scripCode, b.wn.쌆쌕());
+				orderEntryWindow.txtOrderRate.Text = CommonFrontEnd.Common.CommonFunctions.RateKeyFunction(orderEntryWindow.txtOrderRate.Text, scripCode, b.wn.쌆쌕());
 			}
 			else if (Convert.ToString(parameter) == b.wn.쌆슨())
 			{
-				orderEntryWindow.쌇싗.Text = CommonFrontEnd.Common.CommonFunctions.RateKeyFunction(orderEntryWindow.쌇싗.Text, scripCode, b.wn.쌆슨());
+				orderEntryWindow.txtOrderRate.Text = CommonFrontEnd.Common.CommonFunctions.RateKeyFunction(orderEntryWindow.txtOrderRate.Text, scripCode, b.wn.쌆슨());
 			}
 		}
 
@@ -211,12 +211,12 @@ namespace CommonFrontEnd.ViewModel.Order
 				}
 				else if (DefaultFocusControlName == b.wn.슯싹())
 				{
-					orderEntryWindow?.쌝쌘.Focus();
+					orderEntryWindow?.txtOrderQty.Focus();
 					IsOrderQtyFocus = true;
 				}
 				else if (DefaultFocusControlName == b.wn.쌢쌞())
 				{
-					orderEntryWindow?.쌇싗.Focus();
+					orderEntryWindow?.txtOrderRate.Focus();
 					IsOrderRateFocus = true;
 				}
 			}
@@ -234,12 +234,12 @@ namespace CommonFrontEnd.ViewModel.Order
 				}
 				else if (DefaultFocusControlName == b.wn.슯싹())
 				{
-					orderEntryWindow?.쌝쌘.Focus();
+					orderEntryWindow?.txtOrderQty.Focus();
 					IsOrderQtyFocus = true;
 				}
 				else if (DefaultFocusControlName == b.wn.쌢쌞())
 				{
-					orderEntryWindow?.쌇싗.Focus();
+					orderEntryWindow?.txtOrderRate.Focus();
 					IsOrderRateFocus = true;
 				}
 			}
@@ -257,12 +257,12 @@ namespace CommonFrontEnd.ViewModel.Order
 				}
 				else if (DefaultFocusControlName == b.wn.슯싹())
 				{
-					orderEntryWindow?.쌝쌘.Focus();
+					orderEntryWindow?.txtOrderQty.Focus();
 					IsOrderQtyFocus = true;
 				}
 				else if (DefaultFocusControlName == b.wn.쌢쌞())
 				{
-					orderEntryWindow?.쌇싗.Focus();
+					orderEntryWindow?.txtOrderRate.Focus();
 					IsOrderRateFocus = true;
 				}
 			}
@@ -280,12 +280,12 @@ namespace CommonFrontEnd.ViewModel.Order
 				}
 				else if (DefaultFocusControlName == b.wn.슯싹())
 				{
-					orderEntryWindow?.쌝쌘.Focus();
+					orderEntryWindow?.txtOrderQty.Focus();
 					IsOrderQtyFocus = true;
 				}
 				else if (DefaultFocusControlName == b.wn.쌢쌞())
 				{
-					orderEntryWindow?.쌇싗.Focus();
+					orderEntryWindow?.txtOrderRate.Focus();
 					IsOrderRateFocus = true;
 				}
 			}
@@ -303,12 +303,12 @@ namespace CommonFrontEnd.ViewModel.Order
 				}
 				else if (DefaultFocusControlName == b.wn.슯싹())
 				{
-					orderEntryWindow?.쌝쌘.Focus();
+					orderEntryWindow?.txtOrderQty.Focus();
 					IsOrderQtyFocus = true;
 				}
 				else if (DefaultFocusControlName == b.wn.쌢쌞())
 				{
-					orderEntryWindow?.쌇싗.Focus();
+					orderEntryWindow?.txtOrderRate.Focus();
 					IsOrderRateFocus = true;
 				}
 			}
@@ -326,12 +326,12 @@ namespace CommonFrontEnd.ViewModel.Order
 				}
 				else if (DefaultFocusControlName == b.wn.슯싹())
 				{
-					orderEntryWindow?.쌝쌘.Focus();
+					orderEntryWindow?.txtOrderQty.Focus();
 					IsOrderQtyFocus = true;
 				}
 				else if (DefaultFocusControlName == b.wn.쌢쌞())
 				{
-					orderEntryWindow?.쌇싗.Focus();
+					orderEntryWindow?.txtOrderRate.Focus();
 					IsOrderRateFocus = true;
 				}
 			}

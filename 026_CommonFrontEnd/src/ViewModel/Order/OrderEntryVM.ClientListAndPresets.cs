@@ -584,7 +584,7 @@ namespace CommonFrontEnd.ViewModel.Order
             // The code stays -1 for any segment not listed, which leads to the error message
             // below.
             long code = -1;
-            orderEntryWindow?.쌇쌋?.Focus();
+            orderEntryWindow?.btnLimitSubmit?.Focus();
             if (ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Equity.ToString() || ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.Debt.ToString() || ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.EGR.ToString() || ScripSelectedSegment == CommonFrontEnd.Common.Enumerations.Order.ScripSegment.NEquity.ToString())
             {
                 code = ScripSelectedCode;

@@ -180,7 +180,7 @@ Public Class frmExchTrdMemLimtMod
         mStrGetParam(View_Param.GROUPCODE) = strTmGrpCode
         mStrGetParam(View_Param.TMCODE) = strTmCode
         mStrGetParam(View_Param.VALUES_IN_LAKHS) = strValuesInLakhs
-        mStrGetVal(View_Param.MEMTYPE) = CStr(cmeMemberType)
+        mStrGetVal(View_Param.MEMTYPE) = cmeMemberType
         mStrGetVal(View_Param.GROUPCODE) = strDefaultGroupCode
         mStrGetVal(View_Param.TMCODE) = cboClientCode.Text
         If chkLimitsInLacs.Checked Then

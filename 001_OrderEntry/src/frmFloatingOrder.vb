@@ -269,7 +269,7 @@ Public Class frmFloatingOrder
             Me.MaximumSize = New Size(maxWidth, CInt(screenSize))
             Me.MinimumSize = New Size(maxWidth, CInt(screenSize))
             Me.Size = New Size(maxWidth, CInt(screenSize))
-            Me.ctlBuySellControl.Height = CInt(screenSize)
+            Me.ctlBuySellControl.Height = screenSize
         Else
             ' A single order uses a fixed height of 130.
             Me.MaximumSize = New Size(maxWidth, 130)

@@ -82,7 +82,7 @@ Partial Class frmMDI
     Private Shared Function NewOrder(ByVal pstrExchangeId As String, ByVal pstrMarketId As String, ByVal plngToken As Long,
                                      ByVal pstrBuySellIndicator As String, ByVal pblnBestPrice As Boolean) As OrderEntry.OrderInfo
         Dim lobjOrder As OrderEntry.OrderInfo
-        If pstrMarketId = CStr(MKT_EQUITY_VALUE) OrElse pstrMarketId = CStr(MKT_EGR_VALUE) Then
+        If pstrMarketId = MKT_EQUITY_VALUE OrElse pstrMarketId = CStr(MKT_EGR_VALUE) Then
             lobjOrder = New OrderEntry.CashOrderInfo
         Else
             lobjOrder = New OrderEntry.DerivativesOrderInfo

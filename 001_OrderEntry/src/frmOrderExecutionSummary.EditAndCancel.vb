@@ -125,9 +125,9 @@ Partial Public Class frmOrderExecutionSummary
             iKounter = 1
         End If
 
-        If CType(iKounter, Int32) = 0 Then
+        If iKounter = 0 Then
             DisplayMessage(Me, clsConstant.EDIT_ORDER_WITHOUT_SELECTION, ApplicationTitle, Me.Text, MessageBoxIcon.Information)
-        ElseIf CType(iKounter, Int32) > 1 Then
+        ElseIf iKounter > 1 Then
             DisplayMessage(Me, clsConstant.EDIT_MULTIPLE_ORDERS, ApplicationTitle, Me.Text, MessageBoxIcon.Information)
         Else
             If lstSelectedOrder.SubItems(miOEReason).Text.Trim <> clsConstant.ORDER_STATUS_CLOSED AndAlso lstSelectedOrder.SubItems(miOEReason).Text.Trim <> clsConstant.ORDER_STATUS_DELETED Then
@@ -184,7 +184,7 @@ Partial Public Class frmOrderExecutionSummary
             End If
         End If
 
-        If CType(iKounter, Int32) = 0 Then
+        If iKounter = 0 Then
             MessageBox.Show(MainForm, clsConstant.CANCEL_WITHOUT_SELECTION, ApplicationTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Me.Focus()
             Me.Cursor = Cursors.Default

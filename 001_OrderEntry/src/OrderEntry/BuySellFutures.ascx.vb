@@ -201,9 +201,9 @@ Partial Public Class BuySellFuturesControl
     ''' </summary>
     Private Sub SetEventHandlersForKeyDown(ByRef pobjControlCollection As Control.ControlCollection)
         For Each lobjCmp As System.Windows.Forms.Control In pobjControlCollection
-            AddHandler (CType(lobjCmp, System.Windows.Forms.Control)).KeyDown, AddressOf Me.BuySellFutures_KeyDown
-            If CType(lobjCmp, System.Windows.Forms.Control).Controls.Count > 0 Then
-                SetEventHandlersForKeyDown(CType(lobjCmp, System.Windows.Forms.Control).Controls)
+            AddHandler lobjCmp.KeyDown, AddressOf Me.BuySellFutures_KeyDown
+            If lobjCmp.Controls.Count > 0 Then
+                SetEventHandlersForKeyDown(lobjCmp.Controls)
             End If
         Next
     End Sub

@@ -1989,7 +1989,7 @@ namespace CommonFrontEnd.ViewModel
                 // orders get only the price check on Rate below.
                 if (isNewIOC == 1)
                 {
-                    if (!(MasterSharedMemory.objScripMasterDictAll[(Int64)_sCodeHex].statergyID == -1))
+                    if (!(MasterSharedMemory.objScripMasterDictAll[_sCodeHex].statergyID == -1))
                     {
                         _validateReply = string.Empty;
 

@@ -183,7 +183,7 @@ namespace CommonFrontEnd.ViewModel.Touchline
                     TabControl tabControl = tuple.Item2 as TabControl;
 
                     if (SelectedItem != null)
-                        TabName = (((HeaderedContentControl)((TabControl)tabControl).SelectedItem).Header.ToString());
+                        TabName = (((HeaderedContentControl)tabControl.SelectedItem).Header.ToString());
                     else
                         TabName = MarketsComboSelectedItem;
 

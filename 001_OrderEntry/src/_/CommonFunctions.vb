@@ -18,7 +18,7 @@ Namespace 큕
         ''' ArgumentException when the family lacks that style. Only that exception is turned into
         ''' False; any other one reaches the caller. The probe font is disposed at once.
         ''' </summary>
-        Public Function 퀫(ByVal e As System.Drawing.Font) As Boolean
+        Public Function CanCreateItalicFont(ByVal e As System.Drawing.Font) As Boolean
             Try
                 Using kF As New Drawing.Font(e, FontStyle.Italic)
                     Return True
@@ -29,10 +29,10 @@ Namespace 큕
         End Function
 
         ''' <summary>
-        ''' Same probe as 퀫, but for the regular style. Some families exist only in bold or italic,
+        ''' Same probe as CanCreateItalicFont, but for the regular style. Some families exist only in bold or italic,
         ''' and this returns False for them.
         ''' </summary>
-        Public Function 퀘(ByVal e As System.Drawing.Font) As Boolean
+        Public Function CanCreateRegularFont(ByVal e As System.Drawing.Font) As Boolean
             Try
                 Using kF As New Drawing.Font(e, FontStyle.Regular)
                     Return True

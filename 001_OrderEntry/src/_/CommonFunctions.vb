@@ -204,7 +204,7 @@ Namespace 큕
         ''' font. A size of zero or less makes the Font constructor throw, so nothing changes.
         ''' Convert.ToSingle turns 9.75D into 9.75F.
         ''' </summary>
-        Public Sub 큕(ByVal targetControl As Control _
+        Public Sub SetArialRoundedFont(ByVal targetControl As Control _
                         , decFontSize As Decimal)
 
 

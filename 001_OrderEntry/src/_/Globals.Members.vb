@@ -29,7 +29,7 @@ Partial Friend Module Globals
 
     ''' <summary>The program's font routine at the given size.</summary>
     Public Sub ApplyFontSize(ByVal pobjControl As Control, ByVal pdecFontSize As Decimal)
-        퀭.큕(pobjControl, pdecFontSize)
+        퀭.SetArialRoundedFont(pobjControl, pdecFontSize)
     End Sub
 
     Public Property LogBroadcastMarketDepth As Boolean

@@ -186,7 +186,7 @@ Namespace 큕
         ''' Contains is case-sensitive and tests the upper-cased gstrApplicationName, so STAPONL matches only its
         ''' upper-case form.
         ''' </summary>
-        Private Function 퀩() As String
+        Private Function GetDefaultKeymap() As String
             If gstrApplicationName.ToUpper.Contains(AppConstants.STAPONL) Then
                 Return 1
             Else

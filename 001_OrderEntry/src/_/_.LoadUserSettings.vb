@@ -263,7 +263,7 @@ Partial Module 퀭
             gblnAutoShowExchangeTimeSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.AutoShowExchangeTime, False)
             gblnDisableNetposRefreshOnMenuClkSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.DisableNetposRefreshOnMenuClk, False)
 
-            gstrDefaultKeymapSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.DefaultKeymap, 퀩())
+            gstrDefaultKeymapSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.DefaultKeymap, GetDefaultKeymap())
             gintAvgPrcDecSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.AvgPrcDec, 2)
             gblnOpenWindowsInTabSetting = UserSettings.GetValueFromKey(gobjUserSettingsSQLiteConn, UserSettings.OpenWindowsInTab, True)
             ' Tab-opening is also published to the GUI library, which reads its own copy of the

@@ -345,9 +345,9 @@ Namespace 큕
 
                     ' Handlers are attached before Listen so that events raised once listening
                     ' starts reach them.
-                    AddHandler gobjClientServerSocket.SocketListen, AddressOf 퀫
+                    AddHandler gobjClientServerSocket.SocketListen, AddressOf ClientServerSocketListen
                     AddHandler gobjClientServerSocket.SocketMessageDataReceive, AddressOf 큕
-                    AddHandler gobjClientServerSocket.SocketDisconnect, AddressOf 큕
+                    AddHandler gobjClientServerSocket.SocketDisconnect, AddressOf ClientServerSocketDisconnect
                     AddHandler gobjClientServerSocket.SocketError, AddressOf 퀵
 
                     gobjClientServerSocket.Listen(gstrClientServerIP, gintClientServerPort)
@@ -382,7 +382,7 @@ Namespace 큕
         Private Sub 퀵(ByVal s As String)
         End Sub
 
-        Private Sub 큕(ByVal e As SocketConnection.clsgState)
+        Private Sub ClientServerSocketDisconnect(ByVal e As SocketConnection.clsgState)
             gobjClientServerSocket.DisconnectSocket(e.intIndex)
 
             ' Once no client is left connected, the server is closed and cleared, so the next call
@@ -396,7 +396,7 @@ Namespace 큕
         ''' <summary>
         ''' Only the latest connection's index is kept.
         ''' </summary>
-        Private Sub 퀫(ByVal e As SocketConnection.clsgState)
+        Private Sub ClientServerSocketListen(ByVal e As SocketConnection.clsgState)
             gintLastClientIndex = e.intIndex
             Infrastructure.Logger.WriteLog(fn.퀽큈() & e.intIndex)
         End Sub

@@ -471,12 +471,12 @@ Partial Module 퀭
         Try
             StartTraceLogger()
 
-            Dim eThreadExceptionEventHandler As New Threading.ThreadExceptionEventHandler(AddressOf 큕)
+            Dim eThreadExceptionEventHandler As New Threading.ThreadExceptionEventHandler(AddressOf LogThreadException)
 
             AddHandler Application.ThreadException, eThreadExceptionEventHandler
             ' ThreadException covers exceptions on the Windows Forms UI thread. UnhandledException
             ' covers the rest, though it cannot keep the process alive.
-            AddHandler AppDomain.CurrentDomain.UnhandledException, New UnhandledExceptionEventHandler(AddressOf 큕)
+            AddHandler AppDomain.CurrentDomain.UnhandledException, New UnhandledExceptionEventHandler(AddressOf LogUnhandledException)
             Logger.WriteLog(a.fn.퀽퀰())
         Catch ex As Exception
             MyMessage.Show(a.fn.퀽큊() + ex.Message, gstrApplicationName, a.fn.퀎퀢(), CustomDialogIcons.Error)

@@ -200,7 +200,7 @@ Partial Module 퀭
     ''' relies on the thrown object being an Exception. IsTerminating tells whether the runtime ends
     ''' the process after this returns.
     ''' </summary>
-    Private Sub 큕(sender As Object, e As UnhandledExceptionEventArgs)
+    Private Sub LogUnhandledException(sender As Object, e As UnhandledExceptionEventArgs)
         Dim builder As New StringBuilder
         builder.AppendLine(a.fn.퀽퀩())
         builder.AppendLine(a.fn.퀽큧())
@@ -225,7 +225,7 @@ Partial Module 퀭
     ''' but no terminating flag, because this event does not end the process. The two handlers are
     ''' told apart only by their event-argument types.
     ''' </summary>
-    Public Sub 큕(sender As Object, e As Threading.ThreadExceptionEventArgs)
+    Public Sub LogThreadException(sender As Object, e As Threading.ThreadExceptionEventArgs)
         Dim builder As New StringBuilder
         builder.AppendLine(a.fn.퀽쿽())
         builder.AppendLine(a.fn.퀽큧())

@@ -443,7 +443,7 @@ Partial Module 퀭
     ''' <summary>
     ''' Window positions are saved only when gblnSaveWindowLocationAndStateSetting is on. Every error is swallowed without logging.
     ''' </summary>
-    Public Sub 큈()
+    Public Sub SaveWindowLocationsAndSizes()
         Try
             If gobjSessionLoginDetails Is Nothing OrElse gobjSessionLoginDetails.UserId = 0 Then
                 Return

@@ -461,7 +461,7 @@ Partial Module 퀭
     ''' Matching is by exact type, so subclasses are not found. frmMultiLegMW_1 children are always
     ''' skipped, so asking for that type returns Nothing.
     ''' </summary>
-    Public Function 큕(ByVal formType As Type) As System.Windows.Forms.Form
+    Public Function FindMdiChildOfType(ByVal formType As Type) As System.Windows.Forms.Form
 
         For Each child As System.Windows.Forms.Form In gobjMDIWindow.MdiChildren
             If child.GetType Is GetType(frmMultiLegMW_1) Then
@@ -473,7 +473,7 @@ Partial Module 퀭
         Next
         Return Nothing
     End Function
-    Public Function 퀰(ByVal typeName As String) As Object
+    Public Function FindMdiChildByTypeName(ByVal typeName As String) As Object
         Dim formType As Type
         Dim child As System.Windows.Forms.Form
 
@@ -485,7 +485,7 @@ Partial Module 퀭
         Next
         Return Nothing
     End Function
-    Public Function 큊(ByVal typeName As String) As Object
+    Public Function GetOrCreateMdiChildByTypeName(ByVal typeName As String) As Object
         Dim formType As Type
         Dim newForm As Object
         Dim child As System.Windows.Forms.Form
@@ -518,7 +518,7 @@ Partial Module 퀭
 
         Return newForm
     End Function
-    Public Function 퀫(ByVal formType As Type) As System.Collections.ArrayList
+    Public Function FindMdiChildrenOfType(ByVal formType As Type) As System.Collections.ArrayList
 
         Dim child As System.Windows.Forms.Form
         ' This stays Nothing when no child matches, so callers get Nothing rather than an empty

@@ -584,7 +584,7 @@ Partial Module 퀭
     ''' This recurses into child controls. Every TextBox found becomes read-only and gets its
     ''' current trimmed text as a tooltip, and later changes to the text do not update the tooltip.
     ''' </summary>
-    Public Sub 큕(ByVal controls As Control.ControlCollection)
+    Public Sub SetTextBoxesReadOnlyWithToolTips(ByVal controls As Control.ControlCollection)
         Dim toolTip As New ToolTip
         Try
             Dim index As Integer
@@ -602,7 +602,7 @@ Partial Module 퀭
                     End With
                 End If
                 If ctrl.Controls.Count > 0 Then
-                    큕(ctrl.Controls)
+                    SetTextBoxesReadOnlyWithToolTips(ctrl.Controls)
                 End If
             Next
         Catch ex As Exception

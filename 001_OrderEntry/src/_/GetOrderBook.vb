@@ -10,209 +10,209 @@ Namespace 큕
             ''' Backing fields for Field1 to Field20. None is set here, so a field never assigned is
             ''' Nothing and ToString writes an empty slot for it.
             ''' </summary>
-            Private 큋큆 As String
-            Private 큋큤 As String
-            Private 큋퀙 As String
-            Private 큋큙 As String
-            Private 큋큡 As String
-            Private 큋큳 As String
-            Private 큋큪 As String
-            Private 큋퀽 As String
-            Private 큋큈 As String
-            Private 큋큘 As String
-            Private 큋퀕 As String
-            Private 큋퀡 As String
-            Private 큋퀴 As String
-            Private 큋큛 As String
-            Private 큋퀜 As String
-            Private 큋큹 As String
-            Private 큋퀒 As String
-            Private 큋퀝 As String
-            Private 큋퀠 As String
-            Private 큋큐 As String
+            Private mstrField1 As String
+            Private mstrField2 As String
+            Private mstrField3 As String
+            Private mstrField4 As String
+            Private mstrField5 As String
+            Private mstrField6 As String
+            Private mstrField7 As String
+            Private mstrField8 As String
+            Private mstrField9 As String
+            Private mstrField10 As String
+            Private mstrField11 As String
+            Private mstrField12 As String
+            Private mstrField13 As String
+            Private mstrField14 As String
+            Private mstrField15 As String
+            Private mstrField16 As String
+            Private mstrField17 As String
+            Private mstrField18 As String
+            Private mstrField19 As String
+            Private mstrField20 As String
             ''' <summary>
             ''' Shared buffer that ToString appends to. The text it returns is everything this
             ''' buffer holds.
             ''' </summary>
-            Private 큋퀤 As StringBuilder
+            Private msbRequest As StringBuilder
 
             Public Property Field1() As String
                 Get
-                    Return 큋큆
+                    Return mstrField1
                 End Get
                 Set(ByVal value As String)
-                    큋큆 = value
+                    mstrField1 = value
                 End Set
             End Property
 
             Public Property Field2() As String
                 Get
-                    Return 큋큤
+                    Return mstrField2
                 End Get
                 Set(ByVal value As String)
-                    큋큤 = value
+                    mstrField2 = value
                 End Set
             End Property
 
             Public Property Field3() As String
                 Get
-                    Return 큋퀙
+                    Return mstrField3
                 End Get
                 Set(ByVal value As String)
-                    큋퀙 = value
+                    mstrField3 = value
                 End Set
             End Property
 
             Public Property Field4() As String
                 Get
-                    Return 큋큙
+                    Return mstrField4
                 End Get
                 Set(ByVal value As String)
-                    큋큙 = value
+                    mstrField4 = value
                 End Set
             End Property
 
             Public Property Field5() As String
                 Get
-                    Return 큋큡
+                    Return mstrField5
                 End Get
                 Set(ByVal value As String)
-                    큋큡 = value
+                    mstrField5 = value
                 End Set
             End Property
 
             Public Property Field6() As String
                 Get
-                    Return 큋큳
+                    Return mstrField6
                 End Get
                 Set(ByVal value As String)
-                    큋큳 = value
+                    mstrField6 = value
                 End Set
             End Property
 
             Public Property Field7() As String
                 Get
-                    Return 큋큪
+                    Return mstrField7
                 End Get
                 Set(ByVal value As String)
-                    큋큪 = value
+                    mstrField7 = value
                 End Set
             End Property
 
             Public Property Field8() As String
                 Get
-                    Return 큋퀽
+                    Return mstrField8
                 End Get
                 Set(ByVal value As String)
-                    큋퀽 = value
+                    mstrField8 = value
                 End Set
             End Property
 
             Public Property Field9() As String
                 Get
-                    Return 큋큈
+                    Return mstrField9
                 End Get
                 Set(ByVal value As String)
-                    큋큈 = value
+                    mstrField9 = value
                 End Set
             End Property
 
             Public Property Field10() As String
                 Get
-                    Return 큋큘
+                    Return mstrField10
                 End Get
                 Set(ByVal value As String)
-                    큋큘 = value
+                    mstrField10 = value
                 End Set
             End Property
 
             Public Property Field11() As String
                 Get
-                    Return 큋퀕
+                    Return mstrField11
                 End Get
                 Set(ByVal value As String)
-                    큋퀕 = value
+                    mstrField11 = value
                 End Set
             End Property
 
             Public Property Field12() As String
                 Get
-                    Return 큋퀡
+                    Return mstrField12
                 End Get
                 Set(ByVal value As String)
-                    큋퀡 = value
+                    mstrField12 = value
                 End Set
             End Property
 
             Public Property Field13() As String
                 Get
-                    Return 큋퀴
+                    Return mstrField13
                 End Get
                 Set(ByVal value As String)
-                    큋퀴 = value
+                    mstrField13 = value
                 End Set
             End Property
 
             Public Property Field14() As String
                 Get
-                    Return 큋큛
+                    Return mstrField14
                 End Get
                 Set(ByVal value As String)
-                    큋큛 = value
+                    mstrField14 = value
                 End Set
             End Property
 
             Public Property Field15() As String
                 Get
-                    Return 큋퀜
+                    Return mstrField15
                 End Get
                 Set(ByVal value As String)
-                    큋퀜 = value
+                    mstrField15 = value
                 End Set
             End Property
 
             Public Property Field16() As String
                 Get
-                    Return 큋큹
+                    Return mstrField16
                 End Get
                 Set(ByVal value As String)
-                    큋큹 = value
+                    mstrField16 = value
                 End Set
             End Property
 
             Public Property Field17() As String
                 Get
-                    Return 큋퀒
+                    Return mstrField17
                 End Get
                 Set(ByVal value As String)
-                    큋퀒 = value
+                    mstrField17 = value
                 End Set
             End Property
 
             Public Property Field18() As String
                 Get
-                    Return 큋퀝
+                    Return mstrField18
                 End Get
                 Set(ByVal value As String)
-                    큋퀝 = value
+                    mstrField18 = value
                 End Set
             End Property
 
             Public Property Field19() As String
                 Get
-                    Return 큋퀠
+                    Return mstrField19
                 End Get
                 Set(ByVal value As String)
-                    큋퀠 = value
+                    mstrField19 = value
                 End Set
             End Property
 
             Public Property Field20() As String
                 Get
-                    Return 큋큐
+                    Return mstrField20
                 End Get
                 Set(ByVal value As String)
-                    큋큐 = value
+                    mstrField20 = value
                 End Set
             End Property
 
@@ -225,66 +225,66 @@ Namespace 큕
             ''' place.
             ''' </summary>
             Public Overrides Function ToString() As String
-                큋퀤.Length = 0
-                큋퀤.Append(Me.큕())
-                큋퀤.Append(fn.큄())
-                큋퀤.Append(Me.퀫())
-                큋퀤.Append(fn.큄())
-                큋퀤.Append(Me.퀘())
-                큋퀤.Append(fn.큄())
-                큋퀤.Append(Me.퀈())
-                큋퀤.Append(fn.큄())
-                큋퀤.Append(Me.퀀())
-                큋퀤.Append(fn.큄())
-                큋퀤.Append(Me.큓())
-                큋퀤.Append(fn.큄())
-                큋퀤.Append(퀂())
-                큋퀤.Append(fn.큄())
-                큋퀤.Append(Me.클())
-                큋퀤.Append(fn.큄())
-                큋퀤.Append(Me.Field1)
-                큋퀤.Append(fn.큄())
-                큋퀤.Append(Me.Field2)
-                큋퀤.Append(fn.큄())
-                큋퀤.Append(Me.Field3)
-                큋퀤.Append(fn.큄())
-                큋퀤.Append(Me.Field4)
-                큋퀤.Append(fn.큄())
-                큋퀤.Append(Me.Field5)
-                큋퀤.Append(fn.큄())
-                큋퀤.Append(Me.Field6)
-                큋퀤.Append(fn.큄())
-                큋퀤.Append(Me.Field7)
-                큋퀤.Append(fn.큄())
-                큋퀤.Append(Me.Field8)
-                큋퀤.Append(fn.큄())
-                큋퀤.Append(Me.Field9)
-                큋퀤.Append(fn.큄())
-                큋퀤.Append(Me.Field10)
-                큋퀤.Append(fn.큄())
-                큋퀤.Append(Me.Field11)
-                큋퀤.Append(fn.큄())
-                큋퀤.Append(Me.Field12)
-                큋퀤.Append(fn.큄())
-                큋퀤.Append(Me.Field13)
-                큋퀤.Append(fn.큄())
-                큋퀤.Append(Field14)
-                큋퀤.Append(fn.큄())
-                큋퀤.Append(Field15)
-                큋퀤.Append(fn.큄())
-                큋퀤.Append(Field16)
-                큋퀤.Append(fn.큄())
-                큋퀤.Append(Field17)
-                큋퀤.Append(fn.큄())
-                큋퀤.Append(Field18)
-                큋퀤.Append(fn.큄())
-                큋퀤.Append(Field19)
-                큋퀤.Append(fn.큄())
-                큋퀤.Append(Field20)
-                큋퀤.Append(fn.큄())
-                큋퀤.Append(gobjSessionLoginDetails.LoginKeyValue)
+                msbRequest.Length = 0
+                msbRequest.Append(Me.큕())
+                msbRequest.Append(fn.큄())
+                msbRequest.Append(Me.퀫())
+                msbRequest.Append(fn.큄())
+                msbRequest.Append(Me.퀘())
+                msbRequest.Append(fn.큄())
+                msbRequest.Append(Me.퀈())
+                msbRequest.Append(fn.큄())
+                msbRequest.Append(Me.퀀())
+                msbRequest.Append(fn.큄())
+                msbRequest.Append(Me.큓())
+                msbRequest.Append(fn.큄())
+                msbRequest.Append(퀂())
+                msbRequest.Append(fn.큄())
+                msbRequest.Append(Me.클())
+                msbRequest.Append(fn.큄())
+                msbRequest.Append(Me.Field1)
+                msbRequest.Append(fn.큄())
+                msbRequest.Append(Me.Field2)
+                msbRequest.Append(fn.큄())
+                msbRequest.Append(Me.Field3)
+                msbRequest.Append(fn.큄())
+                msbRequest.Append(Me.Field4)
+                msbRequest.Append(fn.큄())
+                msbRequest.Append(Me.Field5)
+                msbRequest.Append(fn.큄())
+                msbRequest.Append(Me.Field6)
+                msbRequest.Append(fn.큄())
+                msbRequest.Append(Me.Field7)
+                msbRequest.Append(fn.큄())
+                msbRequest.Append(Me.Field8)
+                msbRequest.Append(fn.큄())
+                msbRequest.Append(Me.Field9)
+                msbRequest.Append(fn.큄())
+                msbRequest.Append(Me.Field10)
+                msbRequest.Append(fn.큄())
+                msbRequest.Append(Me.Field11)
+                msbRequest.Append(fn.큄())
+                msbRequest.Append(Me.Field12)
+                msbRequest.Append(fn.큄())
+                msbRequest.Append(Me.Field13)
+                msbRequest.Append(fn.큄())
+                msbRequest.Append(Field14)
+                msbRequest.Append(fn.큄())
+                msbRequest.Append(Field15)
+                msbRequest.Append(fn.큄())
+                msbRequest.Append(Field16)
+                msbRequest.Append(fn.큄())
+                msbRequest.Append(Field17)
+                msbRequest.Append(fn.큄())
+                msbRequest.Append(Field18)
+                msbRequest.Append(fn.큄())
+                msbRequest.Append(Field19)
+                msbRequest.Append(fn.큄())
+                msbRequest.Append(Field20)
+                msbRequest.Append(fn.큄())
+                msbRequest.Append(gobjSessionLoginDetails.LoginKeyValue)
                 ' Returns the whole buffer, which holds only what this call appended.
-                Return 큋퀤.ToString()
+                Return msbRequest.ToString()
             End Function
         End Class
 

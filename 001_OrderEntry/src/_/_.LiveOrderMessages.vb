@@ -46,7 +46,7 @@ Partial Module 퀭
     ''' <summary>
     ''' method which handle liveorders messages.it update the collection and inform the work window to update.
     ''' </summary>
-    Public Sub kf(ByVal a_strVal As String)
+    Public Sub QueueLiveOrderMessages(ByVal a_strVal As String)
 
 
         Try
@@ -151,7 +151,7 @@ Partial Module 퀭
     ''' <summary>
     ''' method which handle liveTrades messages.it update the collection and inform the work window to update.
     ''' </summary>
-    Public Sub 퀲(ByVal a_strVal As String)
+    Public Sub QueueLiveTradeMessages(ByVal a_strVal As String)
 
         Try
 
@@ -246,7 +246,7 @@ Partial Module 퀭
     ''' <summary>
     ''' method which handle livenetposition messages.it update the collection and inform the work window to update.
     ''' </summary>
-    Public Sub 퀷(ByVal a_strVal As String)
+    Public Sub QueueLiveNetPositionMessages(ByVal a_strVal As String)
         Try
 
             Dim objMessage As MessageArrivedEventArgs

@@ -300,7 +300,7 @@ Partial Module 퀭
     ''' <summary>
     ''' method which handle order acknowledgement messages.
     ''' </summary>
-    Public Sub 큕(ByVal a_strConnectionID As String, ByVal a_lOrderNum As Integer, ByVal a_iMessageLength As Integer, ByVal a_lScriptCode As Integer)
+    Public Sub QueueOrderAcknowledgement(ByVal a_strConnectionID As String, ByVal a_lOrderNum As Integer, ByVal a_iMessageLength As Integer, ByVal a_lScriptCode As Integer)
         Dim ack As String
         ' Fields are joined with the same separator used for record messages.
         ack = a.fn.퀽퀱() & a_strConnectionID & a.fn.큄() & CStr(a_lOrderNum) & a.fn.큄() & CStr(a_iMessageLength) & a.fn.큄() & CStr(a_lScriptCode)

@@ -311,7 +311,7 @@ Partial Module 퀭
     ''' <summary>
     ''' method which handle message receive for each client.send it to multileg socket collection.
     ''' </summary>
-    Public Sub 큕(ByVal clientText As String, ByVal gState As clsgState)
+    Public Sub ClientServerSocketMessageReceived(ByVal clientText As String, ByVal gState As clsgState)
 
         Dim stMessageReceived As String
         stMessageReceived = clientText
@@ -343,7 +343,7 @@ Partial Module 퀭
                         ' The first value may be at most MaxRow + 1, so one row past the last
                         ' existing row is allowed.
                         If (CInt(listData(2)) >= CInt(listData(3))) AndAlso (CDbl(listData(0)) <= (퀎큖.퀭().MaxRow + 1)) Then
-                            Dim objExcelThread As New Thread(AddressOf 큕)
+                            Dim objExcelThread As New Thread(AddressOf StartExcelOrderEntry)
                             objExcelThread.Name = a.fn.퀽큇()
                             ' The apartment state must be set before Start. STA is what COM
                             ' automation of the spreadsheet needs.
@@ -352,7 +352,7 @@ Partial Module 퀭
                             퀎큖.SetExcelValue(msgStartingString(1).ToString())
                         End If
                     ElseIf listData.Length = 1 Then
-                        Dim objExcelThread As New Thread(AddressOf 큕)
+                        Dim objExcelThread As New Thread(AddressOf StartExcelOrderEntry)
                         objExcelThread.Name = a.fn.퀽큇()
                         objExcelThread.SetApartmentState(ApartmentState.STA)
                         objExcelThread.Start(connectedId)
@@ -427,7 +427,7 @@ Partial Module 퀭
     ''' Thread entry point that receives the connection id. The order entry object is not stored, so
     ''' only the event handler refers to it.
     ''' </summary>
-    Private Sub 큕(ByVal p_obj As Object)
+    Private Sub StartExcelOrderEntry(ByVal p_obj As Object)
         Dim loOE As New OrderEntry.ExcelOrderEntry(CStr(p_obj))
         AddHandler loOE.ForceFullOrderSent, AddressOf 퀏
     End Sub

@@ -346,7 +346,7 @@ Namespace 큕
                     ' Handlers are attached before Listen so that events raised once listening
                     ' starts reach them.
                     AddHandler gobjClientServerSocket.SocketListen, AddressOf ClientServerSocketListen
-                    AddHandler gobjClientServerSocket.SocketMessageDataReceive, AddressOf 큕
+                    AddHandler gobjClientServerSocket.SocketMessageDataReceive, AddressOf ClientServerSocketMessageReceived
                     AddHandler gobjClientServerSocket.SocketDisconnect, AddressOf ClientServerSocketDisconnect
                     AddHandler gobjClientServerSocket.SocketError, AddressOf 퀵
 

@@ -241,7 +241,7 @@ Partial Public Class frmListBankTransactions
             lobjAppSettingsReader = Nothing
             mblnLoaded = True
             SetVllaueTocntrlSearchParams()
-            If Not Global.큕.퀭.gblnDefaultOpenSearchPanelInBooksSetting Then Global.큕.퀭.큕(dockmanger, mblnSearchPanelOpen)
+            If Not Global.큕.퀭.gblnDefaultOpenSearchPanelInBooksSetting Then Global.큕.퀭.ToggleDockPin(dockmanger, mblnSearchPanelOpen)
 
         Catch ex As Exception
             Logger.WriteLog(a.fn.퀝퀣() + ex.Message)

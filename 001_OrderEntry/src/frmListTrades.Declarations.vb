@@ -479,7 +479,7 @@ Partial Public Class frmListTrades
                 CloseMinimizedScreen(True)
             ElseIf e.KeyCode = Keys.F5 Then
                 ' TO DISPLAY F5 SCREEN
-                큕.퀭.큕(dockmanger, _blnFindTrades)
+                큕.퀭.ToggleDockPin(dockmanger, _blnFindTrades)
                 ' If _blnFindTrades is set after SetDefaultFilterValues, focus goes to the
                 ' exchange filter; otherwise the form is reactivated. F5 never reaches
                 ' CallKeyMappedFunction.

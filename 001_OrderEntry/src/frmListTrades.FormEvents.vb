@@ -98,7 +98,7 @@ Partial Public Class frmListTrades
             ScreenShown = True
             ' CloseFormOnDock runs only outside docking-setting mode.
             If Not mblnDockpnlstate Then
-                큕.퀭.큕(dockmanger, mBlnDockProperly)
+                큕.퀭.ToggleDockPin(dockmanger, mBlnDockProperly)
             End If
             ' Remove then add, so repeated loads do not attach ResizeComplete twice.
             RemoveHandler lstOrders.ColumnResizePositionComplete, AddressOf ResizeComplete

@@ -440,7 +440,7 @@ Partial Module 퀭
     ''' reports the new state through isPinned. An empty Contents collection throws and the error is
     ''' logged, leaving isPinned unchanged.
     ''' </summary>
-    Public Sub 큕(ByVal dockManager As Crownwood.Magic.Docking.DockingManager, ByRef isPinned As Boolean)
+    Public Sub ToggleDockPin(ByVal dockManager As Crownwood.Magic.Docking.DockingManager, ByRef isPinned As Boolean)
         Try
             If dockManager.Contents(0).AutoHidePanel Is Nothing OrElse isPinned Then
                 Dim restoreState As New Crownwood.Magic.Docking.RestoreAutoHideState(Crownwood.Magic.Docking.State.DockLeft, dockManager.Contents(0))

@@ -614,7 +614,7 @@ Partial Module 퀭
 
 #Region "Show Quick Quote"
 
-    Public Sub 퀫(ByVal indexName As String, Optional ByVal exchange As String = "")
+    Public Sub ShowIndicesWindow(ByVal indexName As String, Optional ByVal exchange As String = "")
         Dim indice As Utilities.UtilitiesHelper.Indices
         Dim found As Boolean = False
         Dim exchangeId As Integer = 0

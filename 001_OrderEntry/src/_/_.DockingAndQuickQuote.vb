@@ -668,7 +668,7 @@ Partial Module 퀭
 #Region "Options Symbol Selector"
 
 
-    Public Sub 큕(ByRef selector As ContractSelector.EQContractSelector)
+    Public Sub ClearContractSelector(ByRef selector As ContractSelector.EQContractSelector)
         ' Events are suppressed while the fields are cleared and re-enabled afterwards. There is
         ' no Try, so an exception from a setter leaves DoNotFireAnyEvents True.
         selector.DoNotFireAnyEvents = True
@@ -680,7 +680,7 @@ Partial Module 퀭
 
 #Region "Futures and OPtions Symbol Selector"
 
-    Public Sub 큕(ByRef selector As ContractSelector.ContractSelector)
+    Public Sub ClearContractSelector(ByRef selector As ContractSelector.ContractSelector)
         selector.DoNotFireAnyEvents = True
         selector.InstrumentName = fn.퀈()
         selector.Symbol = fn.퀈()
@@ -692,7 +692,7 @@ Partial Module 퀭
 
 #End Region
 
-    Public Sub 큕(ByRef selector As ContractSelector.ContractSelectorNew)
+    Public Sub ClearContractSelector(ByRef selector As ContractSelector.ContractSelectorNew)
         selector.DoNotFireAnyEvents = True
         selector.InstrumentName = fn.퀈()
         selector.Symbol = fn.퀈()

@@ -326,7 +326,7 @@ Partial Module 퀭
     Public Function 큣() As String
         Dim sRetMsg As String
         sRetMsg = a.fn.퀈()
-        쿼()
+        FillMissingConnectionSettings()
         If gobjSessionConnParameters IsNot Nothing Then
             If gobjSessionConnParameters.SERVER Is Nothing OrElse gobjSessionConnParameters.SERVER.Trim.Length = 0 Then
                 sRetMsg = a.fn.큪퀨()
@@ -381,7 +381,7 @@ Partial Module 퀭
 
         Return sRetMsg
     End Function
-    Public Sub 쿼()
+    Public Sub FillMissingConnectionSettings()
         If gstrConnectionModeSetting Is Nothing Then gstrConnectionModeSetting = a.fn.퀈()
         If gstrBroadcastReceiveIPSetting Is Nothing Then gstrBroadcastReceiveIPSetting = a.fn.퀈()
         If gstrBroadcastServerIPSetting Is Nothing Then gstrBroadcastServerIPSetting = a.fn.퀈()

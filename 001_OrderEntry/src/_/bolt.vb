@@ -261,7 +261,7 @@ Partial Module 퀭
     ''' <summary>
     ''' 퀎퀌 or 퀎퀍 selects the SQL Server store. Otherwise settings go to the SQLite store.
     ''' </summary>
-    Public Sub 퀙()
+    Public Sub SaveUserSettingsToSqlOrSQLite()
         If 퀎퀌 OrElse 퀎퀍 Then
             SaveUserSettingsToSql()
         Else

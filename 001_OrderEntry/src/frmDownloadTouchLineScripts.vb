@@ -31,10 +31,6 @@ Public Class frmDownloadTouchLineScripts
         Dim OutPutTouchLine As System.IO.StreamWriter = Nothing
         Try
 
-            ' Opens, and overwrites, the target file before the request, so a failed download
-            ' still leaves it truncated. Finally always closes it.
-            OutPutTouchLine = New System.IO.StreamWriter(TOUCHLINEFILENAME)
-
             arrRelevantData(0) = Constants.MarketwatchConstants.PARAMMARKETWATCHID
             arrRelevantDataTag(0) = mEmpty
 
@@ -66,6 +62,9 @@ Public Class frmDownloadTouchLineScripts
             ' Keeps the text after the first EOF marker. With no marker, IndexOf gives -1, -1 + 1
             ' = 0, and the whole response is written.
             strBaseContent = str.Substring(str.IndexOf(EOF) + 1)
+            ' The target file is opened, and overwritten, only once the download has succeeded, so
+            ' a failed one leaves it as it was. Finally always closes it.
+            OutPutTouchLine = New System.IO.StreamWriter(TOUCHLINEFILENAME)
             OutPutTouchLine.WriteLine(strBaseContent)
             MyMessage.Show(CTouchLineCompleted, ApplicationName, Me.Text, CommonDialog.CustomDialogIcons.Information)
         Catch ex As Exception

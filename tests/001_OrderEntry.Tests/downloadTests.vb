@@ -59,6 +59,34 @@ Public Class downloadTests
         Assert.Equal({"2", "2", "35001", "10525"}, {lobjTouchline(2), lobjTouchline(3), lobjTouchline(4), lobjTouchline(8)})
     End Sub
 
+    ' A touchline download that the server refuses (a watch it doesn't hold) shows the refusal and
+    ' leaves the touchline file of an earlier download as it was.
+    <Fact>
+    Public Sub ARefusedTouchlineDownloadKeepsTheEarlierFile()
+        Dim lobjWait As New ProgramRun.Wait()
+        Dim lobjTexts As New List(Of String)
+        Dim lstrFile As String = Path.Combine(Environment.CurrentDirectory, frmDownloadTouchLineScripts.TOUCHLINEFILENAME)
+        Dim lstrKept As String = Nothing
+        Try
+            File.WriteAllText(lstrFile, "61|earlier")
+            Using New ProgramRun.StandInSetup()
+                ProgramRun.LogIn("DEMO", "demo123", False, basketTests.Steps(lobjWait, lobjTexts,
+                    ProgramRun.Menu("mntDownloadTouchLineScripts_Click"),
+                    basketTests.InWindow(Of frmDownloadTouchLineScripts)(Function(f)
+                                                                 f.cmbMarketWatch.Text = "Unsaved"
+                                                                 f.btnDownloadTouchLine.PerformClick()
+                                                                 Return True
+                                                             End Function),
+                    Shown(lobjTexts, "No market watch")))
+            End Using
+            lobjWait.Check()
+            lstrKept = File.ReadAllText(lstrFile)
+        Finally
+            File.Delete(lstrFile)
+        End Try
+        Assert.Equal("61|earlier", lstrKept)
+    End Sub
+
     ' The order download of the user's account on NSE equity gets the account's order as an
     ' order file, which it names by the order's number for saving; the save dialog's filter is a
     ' placeholder that no dialog takes, so the download stops there with its error message.

@@ -481,9 +481,9 @@ Public Class UserSettings
                 strToBeInserted += "'" + strKey
                 strToBeInserted += "'"
             ElseIf intInsertMode = 2 Then 'transaction order configuration key
-                ' The insert is built only when entry 0 (CODE) equals WhereClauseNotEqualToValue.
-                ' Otherwise the ERROR_IN_CONFIG marker comes back instead of SQL.
-                If arrstrTemp(0) <> WhereClauseNotEqualToValue Then
+                ' An entry 0 (CODE) equal to WhereClauseNotEqualToValue gives the ERROR_IN_CONFIG
+                ' marker instead of SQL. Any other code builds the insert.
+                If arrstrTemp(0) = WhereClauseNotEqualToValue Then
                     strToBeInserted = ERROR_IN_CONFIG
                 Else
                     strToBeInserted = SQLInsertIntoOrderSettings

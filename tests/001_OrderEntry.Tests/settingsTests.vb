@@ -137,6 +137,31 @@ Public Class settingsTests
         End Using
     End Sub
 
+    ' The order settings of a key that the user's settings database holds no row of yet are
+    ' inserted there when saved.
+    <Fact>
+    Public Sub NewOrderSettingsAreInsertedIntoTheUsersDatabase()
+        Dim lstrDatabase As String = IO.Path.GetTempFileName()
+        Dim lstrKey As String = "1^1^" & Constants.General.BUY_VALUE
+        Dim larrValues As String() = Enumerable.Repeat(UserSettings.DefaultOrderSettingValue, 31).ToArray()
+        larrValues(0) = "1" : larrValues(1) = lstrKey
+        If gstrOrdSettings Is Nothing Then gstrOrdSettings = New Hashtable()
+        gstrOrdSettings(lstrKey) = larrValues
+        IO.File.Copy(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(settingsTests).Assembly.Location), "DATABASE_USER_SCREEN_FIELDS.db"), lstrDatabase, True)
+        Try
+            Using lobjConnection As New Finisar.SQLite.SQLiteConnection("Data Source=" & lstrDatabase & ";New=False")
+                lobjConnection.Open()
+                Assert.True(UserSettings.SetOrderSettingsForKey(lobjConnection, 1001, lstrKey))
+                Dim lobjCommand As Finisar.SQLite.SQLiteCommand = lobjConnection.CreateCommand()
+                lobjCommand.CommandText = "SELECT SETTING_CODE FROM KEYTOORDSETTINGTRANSACTIONCODE WHERE SETTING_DESC = '" & lstrKey & "'"
+                Assert.Equal("1", CStr(lobjCommand.ExecuteScalar()))
+            End Using
+        Finally
+            gstrOrdSettings.Remove(lstrKey)
+            IO.File.Delete(lstrDatabase)
+        End Try
+    End Sub
+
     ' A connection profile kept as Local LAN over multicast (direct broadcast) stays so while the
     ' user settings, which read the profile, are open and closed.
     <Fact>

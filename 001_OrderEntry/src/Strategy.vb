@@ -614,29 +614,31 @@ Public Class Strategy
     ''' <summary>
     ''' Sends every entry whose BuySellIndicator equals the given side, or all entries when the side
     ''' is empty. The type test is exact, so any entry that is not exactly CashOrderEntry is cast to
-    ''' DerivativesOrderEntry. An entry of any other type throws InvalidCastException.
+    ''' DerivativesOrderEntry. An entry of any other type throws InvalidCastException. The reason of
+    ''' an order that is refused comes back in pstrValidationMessage.
     ''' </summary>
-    Private Sub PlaceOrder(ByVal pstrValidationMessage As String, Optional ByVal pstrBuySellIndicator As String = "")
+    Private Sub PlaceOrder(ByRef pstrValidationMessage As String, Optional ByVal pstrBuySellIndicator As String = "")
         Dim intScripCount As Integer
+        Dim strMessage As String = Nothing
         For intIndex = 0 To objOrderEntry.Count - 1
             If objOrderEntry(intIndex).GetType Is GetType(CashOrderEntry) Then
                 If pstrBuySellIndicator.Trim.Length = 0 Then
 
-                    DirectCast(objOrderEntry(intIndex), CashOrderEntry).SaveOrder(Nothing, pstrValidationMessage, intScripCount, False, False, False)
+                    If Not DirectCast(objOrderEntry(intIndex), CashOrderEntry).SaveOrder(Nothing, strMessage, intScripCount, False, False, False) Then pstrValidationMessage = strMessage
 
                 Else
                     If pstrBuySellIndicator = DirectCast(objOrderEntry(intIndex), CashOrderEntry).BuySellIndicator Then
 
-                        DirectCast(objOrderEntry(intIndex), CashOrderEntry).SaveOrder(Nothing, pstrValidationMessage, intScripCount, False, True, False)
+                        If Not DirectCast(objOrderEntry(intIndex), CashOrderEntry).SaveOrder(Nothing, strMessage, intScripCount, False, True, False) Then pstrValidationMessage = strMessage
 
                     End If
                 End If
             Else
                 If pstrBuySellIndicator.Trim.Length = 0 Then
-                    DirectCast(objOrderEntry(intIndex), DerivativesOrderEntry).SaveOrder(Nothing, pstrValidationMessage, intScripCount, False, False, True, False)
+                    If Not DirectCast(objOrderEntry(intIndex), DerivativesOrderEntry).SaveOrder(Nothing, strMessage, intScripCount, False, False, True, False) Then pstrValidationMessage = strMessage
                 Else
                     If pstrBuySellIndicator = DirectCast(objOrderEntry(intIndex), DerivativesOrderEntry).BuySellIndicator Then
-                        DirectCast(objOrderEntry(intIndex), DerivativesOrderEntry).SaveOrder(Nothing, pstrValidationMessage, intScripCount, False, False, False, True)
+                        If Not DirectCast(objOrderEntry(intIndex), DerivativesOrderEntry).SaveOrder(Nothing, strMessage, intScripCount, False, False, False, True) Then pstrValidationMessage = strMessage
                     End If
                 End If
             End If

@@ -112,6 +112,18 @@ Public Class orders2Tests
         Assert.Contains(Constants.General.SELL & " 10 @ 102 : 1002", lobjMessages(0))
     End Sub
 
+    ' A quote strategy's order that is refused (a zero quantity) gives the refusal back to the
+    ' strategy's round, which ends the run on it.
+    <Fact>
+    Public Sub AQuoteStrategysRefusedOrderGivesItsReasonBack()
+        Dim lobjOrder As New OrderEntry.CashOrderEntry()
+        lobjOrder.Exchange = Constants.General.EX_NSE : lobjOrder.Volume = "0" : lobjOrder.BuySellIndicator = Constants.General.BUY
+        Dim lobjStrategy As New Strategy(New ArrayList({lobjOrder}), "Quote", 1, 0, 0, "A^B^C", 0)
+        Dim larrArgs As Object() = {"", Constants.General.BUY}
+        GetType(Strategy).GetMethod("PlaceOrder", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(lobjStrategy, larrArgs)
+        Assert.Equal(Constants.General.QUANTITY_ZERO_MSG, larrArgs(0))
+    End Sub
+
     ' The change of a debt order, as the books' modify hands its id to the main window: the order
     ' is read from the server (its pre-edit), and the debt order window shows it, its quantity,
     ' price and client, with the bond of the masters; its deal sends the new quantity, and the

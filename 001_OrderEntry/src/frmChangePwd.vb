@@ -135,6 +135,7 @@ Public Class frmChangePwd
                         Else
                             mstrResult = Chr(0)
                             Call LogError(Me.Text, ERR_PROCESS_CHANGE_PASSWORD, ex)
+                            Exit Sub
                         End If
 
                     End Try
@@ -259,6 +260,7 @@ Public Class frmChangePwd
                         Else
                             mstrResult = Chr(0)
                             Call LogError(Me.Text, ERR_PROCESS_CHANGE_PASSWORD, ex)
+                            Exit Sub
                         End If
 
                     End Try

@@ -802,6 +802,16 @@ Public Class UserAlertsController
                         If oAlert.Is_Arbitrage AndAlso Not oAlert.Is_IndexAlert Then
                             SendCloseMBPMessage(False, oAlert.ArbitrageMBPKey)
                         End If
+                        ' An equity arbitrage alert's thread also stands under the opposite
+                        ' exchange's key, as LoadAlerts and AlertAdded register it.
+                        If oAlert.Is_Arbitrage AndAlso oAlert.MarketId = Constants.General.MKT_EQUITY_VALUE Then
+                            If oAlert.ExchangeId = Constants.General.EX_ZALVITRO_VALUE Then
+                                dblMsgKey = CInt(Security_Index.Security) & Constants.General.HASH & Constants.General.EX_NSE_VALUE & Constants.General.HASH & oAlert.MarketId & Constants.General.HASH & oAlert.NSEToken
+                            ElseIf oAlert.ExchangeId = Constants.General.EX_NSE_VALUE Then
+                                dblMsgKey = CInt(Security_Index.Security) & Constants.General.HASH & Constants.General.EX_ZALVITRO_VALUE & Constants.General.HASH & oAlert.MarketId & Constants.General.HASH & oAlert.ZALVITROToken
+                            End If
+                            If mhtMessagesFromMBP_Securities(dblMsgKey) Is mhtAlerts(oAlert.ToString()) Then mhtMessagesFromMBP_Securities.Remove(dblMsgKey)
+                        End If
                         mhtAlerts.Remove(oAlert.ToString())
                         mhtAlertsToCheck.Remove(oAlert.ToString())
                         ' Exit For must stay directly after the Remove calls. Changing a Hashtable

@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Reflection
 Imports System.Windows.Forms
 Imports Xunit
 
@@ -76,6 +77,43 @@ Public Class alertfeedTests
             lobjWait.Check()
             Assert.Equal(0L, lintBefore)
             Assert.Equal(1L, lintAfter)
+        End Using
+    End Sub
+
+    ' An NSE equity alert that is also an arbitrage alert (with its ZALVITRO token 600) is checked
+    ' on the other exchange's pictures too; once the user deletes it, neither exchange's pictures
+    ' reach it.
+    <Fact>
+    Public Sub ADeletedArbitrageAlertIsNoLongerCheckedOnTheOtherExchange()
+        Using lobjSetup As New ProgramRun.StandInSetup()
+            Dim lstrFolder As String = Path.Combine(Application.StartupPath, "1001")
+            Dim lstrDatabase As String = Path.Combine(lstrFolder, "DATABASE_USER_ALERTS.db")
+            Directory.CreateDirectory(lstrFolder)
+            File.Copy(Path.Combine(Application.StartupPath, "DATABASE_USER_ALERTS.db"), lstrDatabase, True)
+            Using lobjConnection As New Finisar.SQLite.SQLiteConnection("Data Source=" & lstrDatabase & ";New=False")
+                lobjConnection.Open()
+                Dim lobjCommand As Finisar.SQLite.SQLiteCommand = lobjConnection.CreateCommand()
+                lobjCommand.CommandText = "INSERT INTO UserAlert VALUES (8, 1001, 2, 1, '500', '500', '600', 'ACME', '', 1, 0, '" & DateTime.Now.AddDays(1).ToString("yyyy-MM-dd HH:mm:ss") & "', 'arbitrage');" &
+                    "INSERT INTO UserAlertDetail (UADUAID, UADPRICETYPE, UADTYPE, UADVALUETYPE, UADVALUE, UADCOUNT) VALUES (8, 1, 1, 1, 1010000, 0)"
+                lobjCommand.ExecuteNonQuery()
+            End Using
+            If gobjUserAlertController IsNot Nothing Then gobjUserAlertController.StopBroadcastPump = True
+            gobjUserAlertController = Nothing : gobjUserAlertConnection = Nothing
+            Dim lobjMap As FieldInfo = GetType(UserAlertsController).GetField("mhtMessagesFromMBP_Securities", BindingFlags.Instance Or BindingFlags.NonPublic)
+            Dim lintBefore As Integer = -1, lintAfter As Integer = -1
+            Dim lobjWait As New ProgramRun.Wait()
+            ProgramRun.LogIn("DEMO", "demo123", False,
+                Function(main, texts)
+                    If gobjUserAlertController Is Nothing Then Return lobjWait.Over("the user's alerts controller")
+                    lintBefore = CType(lobjMap.GetValue(gobjUserAlertController), Hashtable).Count
+                    frmListUserAlerts.DeleteAlert("8")
+                    lintAfter = CType(lobjMap.GetValue(gobjUserAlertController), Hashtable).Count
+                    Return True
+                End Function)
+            If gobjUserAlertController IsNot Nothing Then gobjUserAlertController.StopBroadcastPump = True
+            lobjWait.Check()
+            Assert.Equal(1, lintBefore)
+            Assert.Equal(0, lintAfter)
         End Using
     End Sub
 

@@ -179,6 +179,29 @@ Public Class oentryTests
         Assert.Contains(Constants.General.BUY & " 10 @ 100 : 1001", lobjMessages(2))
     End Sub
 
+    ' A row that changed an order and then takes a new one treats it as new: asked to keep what the
+    ' user typed, it keeps the quantity typed and not the new order's.
+    <Fact>
+    Public Sub ARowThatChangedAnOrderKeepsTheQuantityTypedForTheNewOrderItTakes()
+        Dim lstrQuantity As String = Nothing
+        Dim lobjEditThenAdd As Func(Of frmMDI, Boolean) =
+            Function(m)
+                Dim lobjRow As OrderEntry.BuySellCashControl = CashRow()
+                If lobjRow Is Nothing Then Return False
+                lobjRow.EditOrder(New OrderEntry.CashOrderInfo With {.Exchange = Constants.General.EX_NSE, .Market = Constants.General.MKT_EQUITY, .BuySellIndicator = Constants.General.BUY,
+                                  .Symbol = "ACME", .Volume = "10", .Price = "100", .OrderNumber = "1001", .OrderId = "1001", .BackOfficeId = "DEMO"}, "")
+                lobjRow.QTY.Text = "25"
+                lobjRow.AddOrder(New OrderEntry.CashOrderInfo With {.Exchange = Constants.General.EX_NSE, .Market = Constants.General.MKT_EQUITY, .BuySellIndicator = Constants.General.BUY,
+                                 .Symbol = "ACME", .Volume = "10", .Price = "100"}, "", True)
+                lstrQuantity = lobjRow.QTY.Text
+                Return True
+            End Function
+        Dim lobjUser As New User()
+        lobjUser.Steps.AddRange({ProgramRun.Menu("mntBuy_Click"), lobjEditThenAdd})
+        Run(lobjUser)
+        Assert.Equal("25", lstrQuantity)
+    End Sub
+
     ' Buy F&O (the menu's derivative buy): a futures order for a contract of the masters goes with
     ' its token and symbol and gets the server's order number.
     <Fact>

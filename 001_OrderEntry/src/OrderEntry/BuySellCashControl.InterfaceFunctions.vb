@@ -156,9 +156,8 @@ Namespace OrderEntry
                         CompName.Enabled = False
                     End If
 
-                    ' m_objOrderDetails is only assigned by EditOrder. Its Mode is that of the
-                    ' last edited order, not this one.
-                    If m_objOrderDetails.Mode = 2 Then
+                    ' This reads the mode of the order entry created above.
+                    If m_objCashOrderEntry.Mode = 2 Then
                         CreateModifyOrderControlsSettings(True, False)
                     Else
                         CreateModifyOrderControlsSettings(True, pblnPrcNQty)
@@ -275,7 +274,7 @@ Namespace OrderEntry
 
                     QTY.Focus()
 
-                    ' Built after the entry is fully set up. AddOrder reads its Mode later.
+                    ' Built after the entry is fully set up.
                     m_objOrderDetails = New ChangedOrderDetails(m_objCashOrderEntry)
                     Return True
                 End If

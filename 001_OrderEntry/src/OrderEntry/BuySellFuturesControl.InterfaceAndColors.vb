@@ -135,9 +135,9 @@ Partial Public Class BuySellFuturesControl
             End If
         End If
 
-        ' This forces the quantity back to 1 unless the exchange is MCX, DGCX, NSE, ZALVITRO or USE and
-        ' the market is currency or commodities. MCX commodities is forced to 1 as well. For
-        ' example, an NSE derivatives contract gets 1 here, not its board lot.
+        ' This forces the quantity back to 1 when the exchange is MCX, DGCX, NSE, ZALVITRO or USE and
+        ' the market is currency or commodities, and for MCX commodities. Every other contract keeps
+        ' the quantity found above; for example, an NSE derivatives contract keeps its board lot.
         If Not (((mclsBusinessLogic.EMS.GetExchangeId(CType(ddcExchange, ComboBox).Text) <> Constants.General.EX_MCX_VALUE) AndAlso (mclsBusinessLogic.EMS.GetExchangeId(CType(ddcExchange, ComboBox).Text) <> Constants.General.EX_DGCX_VALUE) AndAlso (mclsBusinessLogic.EMS.GetExchangeId(CType(ddcExchange, ComboBox).Text) <> Constants.General.EX_NSE_VALUE) AndAlso (mclsBusinessLogic.EMS.GetExchangeId(CType(ddcExchange, ComboBox).Text) <> Constants.General.EX_ZALVITRO_VALUE) AndAlso (mclsBusinessLogic.EMS.GetExchangeId(CType(ddcExchange, ComboBox).Text) <> clsBusinessLogic.CPCodes.GetExchangeId(Constants.General.EX_USE))) OrElse ((mclsBusinessLogic.EMS.GetMarketId(objExchanges.Market) <> Constants.General.MKT_CURRENCY_VALUE) AndAlso (mclsBusinessLogic.EMS.GetMarketId(objExchanges.Market) <> Constants.General.MKT_COMMODITIES_VALUE))) OrElse ((mclsBusinessLogic.EMS.GetExchangeId(CType(ddcExchange, ComboBox).Text) = Constants.General.EX_MCX_VALUE) AndAlso (mclsBusinessLogic.EMS.GetMarketId(objExchanges.Market) = Constants.General.MKT_COMMODITIES_VALUE)) Then
             lngQuantity = 1
         End If

@@ -514,7 +514,7 @@ Public Class MWBroadcastMsg
         ' not caught here.
         If pstrKey.Trim.Length > 0 Then
             Dim strArr() As String = pstrKey.Split("|"c)
-            Return strArr(2).Trim.ToString
+            Return strArr(3).Trim.ToString
         Else
             Return a.fn.퀈()
         End If

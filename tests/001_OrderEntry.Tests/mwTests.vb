@@ -175,4 +175,16 @@ Public Class mwTests
         Assert.Equal({"OPEN|DEMO|KEY1|1|35001^2^2", "OPEN|DEMO|KEY1|1|500^1^1^500~509^1^1^0"}, lstrBoth)
     End Sub
 
+    ' The broadcast store finds a quote by a key laid out as the quote itself (exchange, market and
+    ' token at their places in the message).
+    <Fact>
+    Public Sub TheBroadcastStoreFindsAQuoteByItsMessage()
+        Dim lobjStore As New MWBroadcastMsgColl()
+        Dim lstrQuote As String = "60|0915|" & Constants.General.EX_NSE_VALUE & "|1|500|0|0|100|10150"
+        lobjStore.Add(lstrQuote)
+        Dim larrFound As String() = Nothing
+        Assert.True(lobjStore.GetBroadcastMessages(lstrQuote, larrFound))
+        Assert.Single(larrFound)
+    End Sub
+
 End Class

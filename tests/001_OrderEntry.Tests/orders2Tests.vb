@@ -160,4 +160,21 @@ Public Class orders2Tests
         lobjUser.Run()
     End Sub
 
+    ' Up in the debt order window's quantity of an equity bond steps by the bond's face value, a
+    ' quantity that the window takes: 500 becomes 600 with face 100 and tick 5.
+    <Fact>
+    Public Sub UpInTheQuantityOfAnEquityBondStepsByItsFaceValue()
+        Dim lobjBond As Utilities.BOND = CType(Activator.CreateInstance(GetType(Utilities.BOND), True), Utilities.BOND)
+        lobjBond.Segment = "EQUITY"
+        lobjBond.FaceValue = "100"
+        lobjBond.ActualTickSize = "5"
+        Using lobjWindow As New frmDeptOrderEntryPanel()
+            Dim lenuFlags As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+            GetType(frmDeptOrderEntryPanel).GetField("mobjDeptOrderEntry", lenuFlags).SetValue(lobjWindow, New OrderEntry.DeptOrderEntry With {.DeptContract = lobjBond})
+            lobjWindow.txtQty.Text = "500"
+            GetType(frmDeptOrderEntryPanel).GetMethod("txtQty_KeyUp", lenuFlags).Invoke(lobjWindow, {lobjWindow.txtQty, New KeyEventArgs(Keys.Up)})
+            Assert.Equal("600", lobjWindow.txtQty.Text)
+        End Using
+    End Sub
+
 End Class

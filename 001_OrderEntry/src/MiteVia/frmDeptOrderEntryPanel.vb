@@ -303,6 +303,8 @@ Partial Public Class frmDeptOrderEntryPanel
             End If
             If objOrder IsNot Nothing AndAlso objOrder.DeptContract IsNot Nothing Then
                 dblTickSize = Convert.ToDouble(objOrder.DeptContract.ActualTickSize)
+                ' An equity quantity is a multiple of FaceValue, so it steps by FaceValue.
+                If objOrder.DeptContract.Segment = LSet_ForTrans.EQUITY Then dblTickSize = Convert.ToDouble(objOrder.DeptContract.FaceValue)
             End If
             ' With no contract or a tick size of 0, arrow keys leave the text alone.
             If dblTickSize > 0 Then

@@ -132,19 +132,19 @@ namespace CommonFrontEnd.ViewModel
 
             if (BrowseDirectories.ShowDialog() == System.Windows.Forms.DialogResult.OK)
             {
-                // Directory and full path are stored before the extension check, so a rejected
-                // pick still overwrites them.
+                // The directory is stored before the extension check, so a rejected pick still
+                // overwrites it; the full path is stored only after the check.
                 pathnameOk = System.IO.Path.GetDirectoryName(BrowseDirectories.FileName);
-                PathName = BrowseDirectories.FileName;
 
                 string extension = System.IO.Path.GetExtension(BrowseDirectories.FileName);
                 // Compared in upper case so ".Log" or ".LOG" pass. On rejection BrowseTextbox
-                // keeps its previous value while PathName already points at the rejected file.
+                // and PathName keep their previous values.
                 if (!extension.ToUpper().Equals(".LOG"))
                 {
                     MessageBox.Show("Trade File Only Can be Choosed!", PCommon.CConsts.ErrorCaption, MessageBoxButton.OK, MessageBoxImage.Information);
                     return;
                 }
+                PathName = BrowseDirectories.FileName;
                 var fileName = System.IO.Path.GetFileNameWithoutExtension(PathName);
 
                 var FileNameArr = fileName.ToLower();

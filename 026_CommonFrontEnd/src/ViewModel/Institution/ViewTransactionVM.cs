@@ -197,16 +197,16 @@ namespace CommonFrontEnd.ViewModel.Institution
             openFileDialog1.Filter = "LoG files (*.log)|*.log|All files (*.*)|*.*";
             if (openFileDialog1.ShowDialog() == System.Windows.Forms.DialogResult.OK)
             {
-                // fileName is stored before the extension check. After a rejected file the old
-                // BrowseTextbox remains, but Convert would use the new path.
+                // fileName is stored after the extension check, so a rejected file leaves the
+                // name in BrowseTextbox and the path that Convert reads as they were.
                 previousPath = Path.GetDirectoryName(openFileDialog1.FileName);
-                fileName = openFileDialog1.FileName;
                 string s = Path.GetExtension(openFileDialog1.FileName);
                 if (!s.ToUpper().Equals(".LOG"))
                 {
                     System.Windows.MessageBox.Show("Upload log File format", "Invalid File", MessageBoxButton.OK, MessageBoxImage.Asterisk);
                     return;
                 }
+                fileName = openFileDialog1.FileName;
                 string f = Path.GetFileNameWithoutExtension(fileName);
                 // Only the lower-cased base name is shown and later split on '_'. The full path to
                 // read is kept in fileName.

@@ -62,10 +62,10 @@ namespace CommonFrontEnd.ViewModel
                 Authentication.TargetMember = -1;
                 Authentication.TargetTrader = -1;
                 Authentication.RandomKey = 0;
-                // On a Zalvitro terminal the fixed admin password from the constants is used. On
-                // any other terminal the user's decrypted login password is used.
+                // On a Zalvitro terminal the admin password of the settings file's login section is
+                // used. On any other terminal the user's decrypted login password is used.
                 if (UtilityUI.GETInstance.IsZalvitroTerminal)
-                    Authentication.Password = ConstantMessages.ZALVITROAdminPassword;
+                    Authentication.Password = parser.GetSetting(Constants_CFE.Login, ConstantMessages.ZALVITROAdminPassword);
                 else
                     Authentication.Password = UtilityUI.GETInstance.DecryptedPassword;
                 INSTAuthenticationProcessor processor = new INSTAuthenticationProcessor();

@@ -359,13 +359,15 @@ Partial Public Class frmMDI
 
             strArgument.Append(gstrUserID).Append(ARG_SEPARATOR) ' user id
             strArgument.Append(gstrAccountID).Append(ARG_SEPARATOR)  ' account id
-            strArgument.Append(gstrPassword).Append(ARG_SEPARATOR)  ' password
+            strArgument.Append(ARG_SEPARATOR)  ' password, given on the updater's input
             strArgument.Append(str_On).Append(ARG_SEPARATOR)
             strArgument.Append(strArguAdd)  ' http
             strArgument.Append(gstrCurrSvrDetails.SERVER & constKeyMDIUpateAppURL).Append(ARG_SEPARATOR)  ' Web Address where the files to be downloded
             strArgument.Append(gstrCurrSvrDetails.PROXYUSER).Append(ARG_SEPARATOR)  ' proxy user name
-            strArgument.Append(gstrCurrSvrDetails.PROXYPASSWORD)  ' proxy password
-            Shell(constKEYMDIUpdater & strArgument.ToString, vbNormalFocus, False)
+            Dim objUpdater As Process = Process.Start(New ProcessStartInfo(constKEYMDIUpdater, strArgument.ToString) With {.UseShellExecute = False, .RedirectStandardInput = True})
+            objUpdater.StandardInput.WriteLine(gstrPassword)
+            objUpdater.StandardInput.WriteLine(gstrCurrSvrDetails.PROXYPASSWORD)  ' proxy password
+            objUpdater.StandardInput.Close()
             LogOut(1, EMPTY_STRING, True)
             CleanUpOnExit()
             Application.Exit()

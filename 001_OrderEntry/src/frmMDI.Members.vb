@@ -649,7 +649,8 @@ Partial Public Class frmMDI
     ''' The update (UpgradeVersion): the updater's argument starts with the user's login id and
     ''' back-office id, the scheme of the update's address is the session's, TRUE asks for an
     ''' upgrade, the update lies in a folder of the application server, and the updater is 016's
-    ''' UpgradeVersion.exe beside the program (its command line as Shell reads it).
+    ''' UpgradeVersion.exe beside the program, which reads the password and the proxy password from
+    ''' its input, off the command line.
     ''' </summary>
     Private Const constSecureHTTPS As String = Constants.Values.LinkHttps
     Private Const constHTTP As String = Constants.Values.LinkHttp
@@ -667,7 +668,7 @@ Partial Public Class frmMDI
     Private Const constKeyMDIUpateAppURL As String = "/Updates"
     Private ReadOnly Property constKEYMDIUpdater As String
         Get
-            Return """" & IO.Path.Combine(Application.StartupPath, "UpgradeVersion.exe") & """ "
+            Return IO.Path.Combine(Application.StartupPath, "UpgradeVersion.exe")
         End Get
     End Property
     Private gobjExchangeSpecificMWConnection As Object

@@ -94,6 +94,12 @@ Module startUp
             Else
                 gstrProxyPassword = strAllArgs(6)
             End If
+            ' The program that starts the upgrade gives the password and the proxy password on the
+            ' input, off the command line.
+            If Console.IsInputRedirected Then
+                gstrFtpPassword = If(Console.In.ReadLine(), gstrFtpPassword)
+                gstrProxyPassword = If(Console.In.ReadLine(), gstrProxyPassword)
+            End If
         End If
 
         If IsInDesignerMode() Then

@@ -10,7 +10,8 @@ Public Class updateTests
     ' Download updates starts the updater beside the program (here the test run's start-up
     ' folder, given the updater and the libraries it loads) with the upgrade's argument, the
     ' session's server as the address of its update folder, and ends the program once its log-out
-    ' question is answered. The updater is read from the processes of this machine and stopped.
+    ' question is answered; the password stays off its command line. The updater is read from the
+    ' processes of this machine and stopped.
     <Fact>
     Public Sub DownloadUpdatesStartsTheUpdaterOnTheServersUpdateFolder()
         Dim lobjAdded As New List(Of String)
@@ -47,6 +48,7 @@ Public Class updateTests
         Assert.Contains(IO.Path.Combine(Windows.Forms.Application.StartupPath, "UpgradeVersion.exe"), lstrCommand)
         Dim larrArgument As String() = lstrCommand.Substring(lstrCommand.IndexOf("UpgradeVersion.exe") + 19).Trim().Split("|"c)
         Assert.Equal("DEMO", larrArgument(0))
+        Assert.DoesNotContain("demo123", lstrCommand)
         Assert.Equal("TRUE", larrArgument(3))
         Assert.Equal("http://" & lstrServer & "/Updates", larrArgument(4))
     End Sub

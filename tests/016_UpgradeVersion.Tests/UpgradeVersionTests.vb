@@ -14,6 +14,44 @@ Public Class UpgradeVersionTests
         " a.GetType(""UpgradeVersion.startUp"").GetMethod(""CreateBackUpFolder"").Invoke(null, null);" &
         " System.Console.Write(UpgradeVersion.clsDownLoadVersion.UnZip(""Application_Version4.zip"", 1024)); } }"
 
+    ' The start's argument without the passwords (FALSE rolls back, which finds no backup here); the
+    ' launcher writes what the updater then holds as the password and the proxy password.
+    Private Const PASSWORD_LAUNCHER As String =
+        "class L { static void Main() {" &
+        " var m = System.Reflection.Assembly.LoadFrom(""UpgradeVersion.exe"").GetType(""UpgradeVersion.startUp"");" &
+        " m.GetMethod(""Main"").Invoke(null, new object[] { new[] { ""DEMO|1||FALSE|http://host/Updates|proxy|"" } });" &
+        " var o = new System.IO.StreamWriter(System.Console.OpenStandardOutput());" &
+        " o.Write(m.GetField(""gstrFtpPassword"").GetValue(null) + "" "" + m.GetField(""gstrProxyPassword"").GetValue(null)); o.Flush(); } }"
+
+    ' The program that starts the upgrade gives the password and the proxy password on the
+    ' updater's input, not on its command line.
+    <Fact>
+    Public Sub TakesThePasswordsFromItsInput()
+        Dim lstrApp As String = Path.Combine(Path.GetTempPath(), "upgrade_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(lstrApp)
+        Dim lstrBin As String = Path.GetDirectoryName(GetType(UpgradeVersion.clsDownLoadVersion).Assembly.Location)
+        For Each lstrFile As String In Directory.GetFiles(lstrBin, "*.*")
+            If lstrFile.EndsWith(".dll") OrElse lstrFile.EndsWith("UpgradeVersion.exe") Then File.Copy(lstrFile, Path.Combine(lstrApp, Path.GetFileName(lstrFile)))
+        Next
+        Dim lobjOptions As New CompilerParameters(New String() {Path.Combine(lstrApp, "UpgradeVersion.exe")}, Path.Combine(lstrApp, "Launcher.exe"))
+        lobjOptions.GenerateExecutable = True
+        Assert.Empty(New Microsoft.CSharp.CSharpCodeProvider().CompileAssemblyFromSource(lobjOptions, PASSWORD_LAUNCHER).Errors)
+
+        Dim lobjStart As New ProcessStartInfo("mono", "Launcher.exe")
+        lobjStart.WorkingDirectory = lstrApp
+        lobjStart.UseShellExecute = False
+        lobjStart.RedirectStandardInput = True
+        lobjStart.RedirectStandardOutput = True
+        Using lobjProcess As Process = Process.Start(lobjStart)
+            lobjProcess.StandardInput.WriteLine("demo123")
+            lobjProcess.StandardInput.WriteLine("proxy123")
+            lobjProcess.StandardInput.Close()
+            Assert.Equal("demo123 proxy123", lobjProcess.StandardOutput.ReadToEnd())
+            lobjProcess.WaitForExit()
+        End Using
+        Directory.Delete(lstrApp, True)
+    End Sub
+
     <Fact>
     Public Sub UnpacksTheUpgradeZipIntoTheAppFolderAndKeepsTheOldFilesInBackUp()
         Dim lstrApp As String = Path.Combine(Path.GetTempPath(), "upgrade_" & Guid.NewGuid().ToString("N"))

@@ -337,15 +337,15 @@ Public Class frmExchTrdMemLimtMod
             lbllacs3.Visible = True
             lbllacs4.Visible = True
             If txtTotalLimit.Text.Trim.Length > 0 AndAlso CDbl(txtTotalLimit.Text.Trim) > 0 Then
-                ' Only positive, non-empty values are divided when switching to lakhs. For
-                ' example, 1500000 becomes 15. Unchecking multiplies any non-empty value back,
-                ' including zero.
+                ' Positive total and used limits, and any non-zero remaining limit (negative when
+                ' more is used than the total), are divided when switching to lakhs. For example,
+                ' 1500000 becomes 15. Unchecking multiplies any non-empty value back.
                 txtTotalLimit.Text = CStr(CDec(txtTotalLimit.Text.Trim) / 100000D)
             End If
             If txtUsedLimit.Text.Trim.Length > 0 AndAlso CDbl(txtUsedLimit.Text.Trim) > 0 Then
                 txtUsedLimit.Text = CStr(CDec(txtUsedLimit.Text.Trim) / 100000D)
             End If
-            If txtRemLimt.Text.Trim.Length > 0 AndAlso CDbl(txtRemLimt.Text.Trim) > 0 Then
+            If txtRemLimt.Text.Trim.Length > 0 AndAlso CDbl(txtRemLimt.Text.Trim) <> 0 Then
                 txtRemLimt.Text = CStr(CDec(txtRemLimt.Text.Trim) / 100000D)
             End If
         Else

@@ -220,6 +220,20 @@ Public Class useradminTests
         Assert.Contains(frmExchTrdMemLimtMod.strPrompClientCode, lobjMessages.Single())
     End Sub
 
+    ' A member who used more than the total, shown in units: the negative remaining limit is shown
+    ' in lakhs when the box is ticked, and in units again when it is cleared.
+    <Fact>
+    Public Sub ANegativeRemainingLimitGoesToLakhsAndBack()
+        Using lfrmLimits As New frmExchTrdMemLimtMod()
+            lfrmLimits.IsInLakhs = False
+            lfrmLimits.setRemLimit("1000000", "1500000")
+            lfrmLimits.IsInLakhs = True
+            Assert.Equal(-5D, CDec(lfrmLimits.txtRemLimt.Text))
+            lfrmLimits.IsInLakhs = False
+            Assert.Equal(-500000D, CDec(lfrmLimits.txtRemLimt.Text))
+        End Using
+    End Sub
+
     ' A 6A/7A entry of a ZALVITRO equity scrip of the masters' archive: the window sends the scrip's token,
     ' quantity, value, custodian and client, and shows the server's reply.
     <Fact>

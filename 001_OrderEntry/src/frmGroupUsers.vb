@@ -127,7 +127,7 @@ Public Class frmGroupUsers
             ' while Delim_Char is a single character. The list is known to be non-empty here, so
             ' the string is never Nothing.
             istrSubUsersId = istrSubUsersId.Substring(0, istrSubUsersId.Length - 1)
-            pstrFieldList(1) = MapsToDelivery.BR_SUBUSER_GROUP
+            pstrFieldList(1) = MapsToDelivery.BR_ADD_SUBUSER_GROUP
             pstrFieldData(1) = istrSubUsersId
         End If
 
@@ -139,7 +139,7 @@ Public Class frmGroupUsers
             ' As above, this drops the trailing delimiter from the reversed ID list built from
             ' lstRemoveSubUsers.
             isbSubUsersId = isbSubUsersId.Substring(0, isbSubUsersId.Length - 1)
-            pstrFieldList(2) = MapsToDelivery.BR_ADD_SUBUSER_GROUP
+            pstrFieldList(2) = MapsToDelivery.BR_SUBUSER_GROUP
             pstrFieldData(2) = isbSubUsersId
         End If
 

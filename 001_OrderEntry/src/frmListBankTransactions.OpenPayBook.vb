@@ -111,7 +111,7 @@ Partial Public Class frmListBankTransactions
         Me.objUserInput.SelectedOptionType = Constants.General.EMPTY
         ' Contract details are read only for an exchange and token above 0 and a market above 1.
         ' Otherwise expiry, strike and option type stay empty.
-        If CDbl(pstrExchangeId) > 0 AndAlso CDbl(pstrMarketId) > 1 AndAlso CDbl(pstrToken) > 0 Then
+        If Val(pstrExchangeId) > 0 AndAlso Val(pstrMarketId) > 1 AndAlso Val(pstrToken) > 0 Then
             Dim objScript As ContractBase
             objScript = FastTrade.Scripts.GetScript(CInt(pstrExchangeId), CLng(pstrToken), CInt(pstrMarketId))
             If objScript IsNot Nothing Then

@@ -392,4 +392,21 @@ Public Class settingsTests
         Assert.True(lobjRows.Count = 1 AndAlso lobjRows(0).StartsWith("1|DEMO|") AndAlso lobjRows(0).EndsWith("|75000.00"), String.Join(" // ", lobjRows))
     End Sub
 
+    ' The payments book opens for a time window with every filter blank, as its plain open does:
+    ' a blank exchange, market or token is no contract.
+    <Fact>
+    Public Sub ThePaymentsBookOpensForATimeWindowWithBlankFilters()
+        Using New ProgramRun.StandInSetup()
+            Dim lobjPlayer As New Player()
+            lobjPlayer.Step("the ribbon's payments", ProgramRun.Menu("mntPayments_Click"))
+            lobjPlayer.Step("the payments book opened for the day", Function(m)
+                                                                         Dim lfrmBook As frmListBankTransactions = ProgramRun.Open(Of frmListBankTransactions)()
+                                                                         If lfrmBook Is Nothing Then Return False
+                                                                         lfrmBook.OpenPayBook("", "", "", "", "", "", "", "", "", "", "", "", "", "", "", "", "", Date.Today, Date.Now)
+                                                                         Return lfrmBook.Visible
+                                                                     End Function)
+            lobjPlayer.Run()
+        End Using
+    End Sub
+
 End Class

@@ -121,7 +121,7 @@ Public Class frmListMarketWatch
         tbMarketwatch_SelectedIndexChanged(Nothing, Nothing)
         ' Removing a tab here matters later, because InitMarketWatch fills the index and industry
         ' combos only while their tab is still in tbMarketwatch.
-        If goHshUserDefinedMW IsNot Nothing Then
+        If goHshIndices IsNot Nothing Then
             If goHshIndices.Count = 0 Then
                 tbMarketwatch.Controls.Remove(tapIndex)
             End If

@@ -526,6 +526,8 @@ Partial Public Class frmListNetPosition
                     Dim szUnderlying As String = _
                             rsNP.getFieldByName(1, a.fn.쿼큷(), 0)
                     If szUnderlying = a.fn.큰큚() Then
+                        restOfMessage = restOfMessage.Remove(0, strPositionData.Length)
+                        nNextPositionAt = restOfMessage.IndexOf(a.fn.퀫퀕())
                         Continue For
                     End If
 

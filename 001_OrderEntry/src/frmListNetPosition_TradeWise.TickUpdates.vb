@@ -547,9 +547,9 @@ Partial Public Class frmListNetPosition_TradeWise
     ''' <summary>
     ''' For the currency market type, a long position earns when the price rises and a short
     ''' position earns when it falls. Example: close 82.50, current 82.75, qty -1000 gives
-    ''' (82.50-82.75)*1000 = -250. For all other types the result is (current - close) * |qty|
-    ''' whatever the sign of qty. Example: current 110, close 100, qty -5 gives 50. Zero quantity
-    ''' always gives 0.
+    ''' (82.50-82.75)*1000 = -250. For all other types the result is (current - close) * qty, so
+    ''' a short position loses when the price rises. Example: current 110, close 100, qty -5 gives
+    ''' -50. Zero quantity always gives 0.
     ''' </summary>
     Private Function CalculateNetValue(ByVal exchangeCode As Integer, ByVal marketType As String, ByVal currentPrice As Double, ByVal netQty As Integer, ByVal beforeClose As Double, ByVal counter As Long) As Double
         Dim netValue As Double = 0.0
@@ -567,13 +567,13 @@ Partial Public Class frmListNetPosition_TradeWise
             Else
                 If exchangeCode <> Constants.General.EX_NSE_VALUE OrElse marketType <> Constants.General.MKT_DERIVATIVE_VALUE Then
                     If netQty <> 0 Then
-                        netValue = ((currentPrice - beforeClose) * Math.Abs(netQty))
+                        netValue = ((currentPrice - beforeClose) * netQty)
                     Else
                         netValue = 0.0
                     End If
                 Else
                     If netQty <> 0 Then
-                        netValue = ((currentPrice - beforeClose) * Math.Abs(netQty))
+                        netValue = ((currentPrice - beforeClose) * netQty)
                     Else
                         netValue = 0.0
                     End If

@@ -215,7 +215,8 @@ Partial Public Class frmListOrders
 
     ''' <summary>
     ''' Releases held bulk orders picked by checkbox when checkboxes are shown, otherwise by
-    ''' selection. The count, the first row and the side check below all follow that choice.
+    ''' selection. The count, the first row, the side check below and the ids sent all follow that
+    ''' choice.
     ''' </summary>
     Private Sub VirtualBulkReleaseToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim arrHeader(5) As String
@@ -316,7 +317,7 @@ Partial Public Class frmListOrders
             ' Only Yes sends; No and Cancel just restore the cursor. Only the first two of the six
             ' header and value slots are filled.
             arrHeader(0) = Constants.Orders.OE_ID
-            arrValue(0) = GetSelectedOEID(False)
+            arrValue(0) = GetSelectedOEID(True)
             arrHeader(1) = PARAMBULKORDERMODE
             arrValue(1) = PARAMBULKORDERMODERELEASE
 

@@ -521,8 +521,8 @@ Partial Public Class frmListTrades
                 Dim tradeQuantity As Integer = Integer.Parse(recObj.getField(5, colQuantity))
                 Dim tradeValue As Double = CDbl(recObj.getField(5, colTradeValue))
                 Dim initMargin As String = recObj.getField(5, colMultiplier)
-                Dim newQty As String = recObj.getField(5, colQuantity)   'Quantity
-                Dim newQtyonTrd As String = recObj.getField(5, colTradeValue)
+                Dim newQty As String = listaddLvw.GetItemAt(totalRowIndex, colQuantity)   'Quantity of the totals row
+                Dim newQtyonTrd As String = listaddLvw.GetItemAt(totalRowIndex, colTradeValue)
                 Dim instrument As String = recObj.getField(5, colInstrument)
                 Dim companyName As String = recObj.getField(5, colSymbol)
                 Dim market As String = recObj.getField(5, colMarket)

@@ -51,7 +51,7 @@ Partial Public Class frmMDI
                 Dim oObj As Control = FindInheritedList(c, controlPath)
                 If oObj IsNot Nothing Then
                     controlPath.Add(c)
-                    oObj1 = Nothing
+                    oObj1 = oObj
                     Exit For
                 End If
             Next

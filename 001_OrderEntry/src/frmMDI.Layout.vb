@@ -394,7 +394,7 @@ Partial Public Class frmMDI
         ' pnlMain
         ' 
         Me.pnlMain.AutoScroll = True
-        Me.pnlMain.BackColor = System.Drawing.Color.FromArgb(CType(CType(SimulatorTheme, Byte), Integer), CType(CType(BooksTickness, Byte), Integer), CType(CType(SimulatorUIStyle, Byte), Integer))
+        Me.pnlMain.BackColor = System.Drawing.Color.FromArgb(CType(CType(BackColorRed, Byte), Integer), CType(CType(BackColorGreen, Byte), Integer), CType(CType(BackColorBlue, Byte), Integer))
         Me.pnlMain.ForeColor = System.Drawing.Color.FromArgb(CType(CType(ForeColorRed, Byte), Integer), CType(CType(ForeColorGreen, Byte), Integer), CType(CType(ForeColorBlue, Byte), Integer))
         Me.pnlMain.Controls.Add(Me.ObjTabMain)
         Me.pnlMain.Controls.Add(Me.splMain)
@@ -605,7 +605,7 @@ Partial Public Class frmMDI
         ' 
         ' PnlData
         ' 
-        Me.PnlData.BackColor = System.Drawing.Color.FromArgb(CType(CType(SimulatorTheme, Byte), Integer), CType(CType(BooksTickness, Byte), Integer), CType(CType(SimulatorUIStyle, Byte), Integer))
+        Me.PnlData.BackColor = System.Drawing.Color.FromArgb(CType(CType(BackColorRed, Byte), Integer), CType(CType(BackColorGreen, Byte), Integer), CType(CType(BackColorBlue, Byte), Integer))
         Me.PnlData.Controls.Add(Me.PnlDataMain)
         Me.PnlData.Dock = System.Windows.Forms.DockStyle.Right
         Me.PnlData.Font = New System.Drawing.Font(FontConstants.FontFamilyName, 8.25F, System.Drawing.FontStyle.Bold)
@@ -787,7 +787,7 @@ Partial Public Class frmMDI
         ' 
         ' pnlTickers
         ' 
-        Me.pnlTickers.BackColor = System.Drawing.Color.FromArgb(CType(CType(SimulatorTheme, Byte), Integer), CType(CType(BooksTickness, Byte), Integer), CType(CType(SimulatorUIStyle, Byte), Integer))
+        Me.pnlTickers.BackColor = System.Drawing.Color.FromArgb(CType(CType(BackColorRed, Byte), Integer), CType(CType(BackColorGreen, Byte), Integer), CType(CType(BackColorBlue, Byte), Integer))
         Me.pnlTickers.Controls.Add(Me.pnlTickerRow2)
         Me.pnlTickers.Controls.Add(Me.ctxTickerStrip)
         Me.pnlTickers.Controls.Add(Me.pnlTickerRow1)

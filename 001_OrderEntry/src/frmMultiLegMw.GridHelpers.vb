@@ -671,7 +671,7 @@ Partial Public Class frmMultiLegMW
     ''' <remarks></remarks>
     Friend Sub SetSelectedScriptRow()
         Dim intSelectedIndex As Integer
-        If Not blnValueFromCashFund OrElse objFrmBulkOrders IsNot Nothing Then
+        If Not blnValueFromCashFund AndAlso objFrmBulkOrders IsNot Nothing Then
             For intBookCount As Integer = 0 To objFrmBulkOrders.getctlScript.NumberOfLegs - 1
                 ' Each leg key is MarketWatchId, PREFIX_ADJUSTED and the leg index. Legs are
                 ' matched in order, so the last leg found in the grid ends up selected.
@@ -685,7 +685,7 @@ Partial Public Class frmMultiLegMW
 
         ' SetData runs only while the grid is under the row limit. At the limit, checkForMaxScrips
         ' has already shown the message.
-        If Not objFrmBulkOrders.checkForMaxScrips() Then
+        If objFrmBulkOrders IsNot Nothing AndAlso Not objFrmBulkOrders.checkForMaxScrips() Then
             objFrmBulkOrders.getctlScript.SetData()
         End If
 

@@ -16,8 +16,8 @@ Partial Public Class frmMultilegOrderEntryPanel
     Dim mstrBroker As String
 
     ''' <summary>
-    ''' The numbering is reversed: intMarketId1 is written for line item 4 and intMarketId4 for line
-    ''' item 1.
+    ''' intMarketId1 is written for line item 1 (control 4) and intMarketId4 for line item 4
+    ''' (control 1).
     ''' </summary>
     Dim intMarketId1 As Integer
     Dim intMarketId2 As Integer
@@ -27,8 +27,8 @@ Partial Public Class frmMultilegOrderEntryPanel
     Dim intMarketId4 As Integer
 
     ''' <summary>
-    ''' These are set by ValidateOrderForBrokerage and kept between calls, and nothing in this class
-    ''' clears them.
+    ''' The scrip name of the leg in control 4 to 1 (line item 1 to 4). ValidateOrderForBrokerage
+    ''' clears them first, so it compares only the names that it has read.
     ''' </summary>
     Dim strScripName4 As String
 
@@ -252,6 +252,11 @@ Partial Public Class frmMultilegOrderEntryPanel
 
         Try
 
+            strScripName4 = Nothing
+            strScripName3 = Nothing
+            strScripName2 = Nothing
+            strScripName1 = Nothing
+
             ' Line item n is control 5 - n, so the messages call control 4 item 1.
             For intLoopVar = 1 To pnlBase.Controls.Count - 1
 
@@ -436,7 +441,7 @@ Partial Public Class frmMultilegOrderEntryPanel
                             If objCon.Id < 50000000 Then
                                 ' Only neighbouring names are compared: item 4 with 3, 3 with 2,
                                 ' and 2 with 1.
-                                If intLoopVar = 4 Then
+                                If intControlCount = 4 Then
                                     intMarketId1 = CmpFormH.objExchangeFactory.GetMarketId(objMultiLegControl.Market)
 
                                     If intMarketId1 = General.MKT_EQUITY_VALUE Then
@@ -445,7 +450,7 @@ Partial Public Class frmMultilegOrderEntryPanel
                                         strScripName4 = objCon.Name
                                     End If
 
-                                ElseIf intLoopVar = 3 Then
+                                ElseIf intControlCount = 3 Then
                                     intMarketId2 = CmpFormH.objExchangeFactory.GetMarketId(objMultiLegControl.Market)
                                     If intMarketId2 = General.MKT_EQUITY_VALUE Then
                                         strScripName3 = objSec.Symbol
@@ -462,7 +467,7 @@ Partial Public Class frmMultilegOrderEntryPanel
                                         Return False
 
                                     End If
-                                ElseIf intLoopVar = 2 Then
+                                ElseIf intControlCount = 2 Then
                                     intMarketId3 = CmpFormH.objExchangeFactory.GetMarketId(objMultiLegControl.Market)
                                     If intMarketId3 = General.MKT_EQUITY_VALUE Then
                                         strScripName2 = objSec.Symbol
@@ -508,7 +513,7 @@ Partial Public Class frmMultilegOrderEntryPanel
                         ' set of name fields, so an equity leg and a contract leg with equal names
                         ' count as a repeat.
                         If Not objSec Is Nothing Then
-                            If intLoopVar = 4 Then
+                            If intControlCount = 4 Then
                                 intMarketId1 = CmpFormH.objExchangeFactory.GetMarketId(objMultiLegControl.Market)
 
                                 If intMarketId1 = General.MKT_EQUITY_VALUE Then
@@ -517,7 +522,7 @@ Partial Public Class frmMultilegOrderEntryPanel
                                     strScripName4 = objCon.Name
                                 End If
 
-                            ElseIf intLoopVar = 3 Then
+                            ElseIf intControlCount = 3 Then
                                 intMarketId2 = CmpFormH.objExchangeFactory.GetMarketId(objMultiLegControl.Market)
                                 If intMarketId2 = General.MKT_EQUITY_VALUE Then
                                     strScripName3 = objSec.Symbol
@@ -534,7 +539,7 @@ Partial Public Class frmMultilegOrderEntryPanel
                                     Return False
 
                                 End If
-                            ElseIf intLoopVar = 2 Then
+                            ElseIf intControlCount = 2 Then
                                 intMarketId3 = CmpFormH.objExchangeFactory.GetMarketId(objMultiLegControl.Market)
                                 If intMarketId3 = General.MKT_EQUITY_VALUE Then
                                     strScripName2 = objSec.Symbol

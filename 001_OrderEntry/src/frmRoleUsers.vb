@@ -225,10 +225,14 @@ Public Class frmRoleUsers
 
         Cursor.Current = Cursors.WaitCursor
         ' Cancel drops both change tables and the list without reloading anything. The stored
-        ' associations reappear only after another role lookup.
+        ' associations reappear only after another role lookup, and until then Save, Add and Add
+        ' All, which read the change tables, stay disabled, as after load.
         Me._hshSearchedUsers = Nothing
         Me._hshRemovedUsers = Nothing
         lvwAssociatedUsers.Items.Clear()
+        lvwAssociatedUsers.Enabled = False
+        DisableAddButtons()
+        btnSave.Enabled = False
         Cursor.Current = Cursors.Default
     End Sub
     Private Sub btnRemoveAll_Click(ByVal objSender As System.Object, ByVal objEventArgs As System.EventArgs) Handles btnRemoveAll.Click
@@ -796,9 +800,9 @@ Public Class frmRoleUsers
     'By calling this function User can enable the Add User corresponding Buttons.
     '***************************************************************************************************************
     Public Sub EnableAddUserButtons()
-        ' lvwAssociatedUsers starts disabled in Load and is enabled only by
-        ' btnFindUserForRole_Click. Until a role's users have been loaded, this leaves Add and Add
-        ' All disabled.
+        ' lvwAssociatedUsers starts disabled in Load, is disabled again by Save and Cancel, and is
+        ' enabled only by btnFindUserForRole_Click. Until a role's users have been loaded, this
+        ' leaves Add and Add All disabled.
         If lvwAssociatedUsers.Enabled Then
             btnAdd.Enabled = True
             btnAddAll.Enabled = True
@@ -968,11 +972,14 @@ Public Class frmRoleUsers
             MyMessage.Show(ex.Message, gstrMyTitle, Me.Text, CustomDialogIcons.Warning)
         End Try
         ' These lines run after a failed save as well as a successful one. The change tables and
-        ' the selected role are cleared either way, so another save needs a new role lookup first.
+        ' the selected role are cleared either way, so another save needs a new role lookup first;
+        ' until then Add and Add All, which read the change tables, stay disabled, as after load.
         btnSave.Enabled = False
         btnCancel.Enabled = False
         btnRemoveAll.Enabled = True
         btnRemove.Enabled = True
+        lvwAssociatedUsers.Enabled = False
+        DisableAddButtons()
         Me._hshSearchedUsers = Nothing
         Me._hshRemovedUsers = Nothing
         objRecord = Nothing

@@ -127,6 +127,7 @@ Public Class useradminTests
 
     ' A role made on the server is found by its name and has no users of the login id typed; the
     ' user found by login id and added to it and saved is what the server lists as its users then.
+    ' After the save, and after Cancel, Add and Save wait for the next role lookup: no message.
     <Fact>
     Public Sub AUserAddedToARoleIsListedAsItsUser()
         Dim lobjUser As New ProgramRun.User()
@@ -158,15 +159,26 @@ Public Class useradminTests
                                                             Return True
                                                         End Function)
         lobjUser.WaitForMessage(2)
+        lobjUser.Add("add pressed after the save", Function(m)
+                                                       Press(lfrmWindow.btnAdd)
+                                                       Return True
+                                                   End Function)
         lobjUser.Add("the role's users asked for again", Function(m)
                                                              Press(lfrmWindow.btnFindUserForRole)
                                                              Return True
                                                          End Function)
-        lobjUser.Add("the role's users listed", Function(m)
-                                                    If lfrmWindow.lvwAssociatedUsers.Items.Count = 0 AndAlso lobjUser.Messages.Count = 2 Then Return False
-                                                    lobjUsers = lfrmWindow.lvwAssociatedUsers.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToList()
-                                                    Return True
-                                                End Function)
+        lobjUser.Add("the role's users listed, then cancel and add pressed", Function(m)
+                                                                                 If lfrmWindow.lvwAssociatedUsers.Items.Count = 0 AndAlso lobjUser.Messages.Count = 2 Then Return False
+                                                                                 lobjUsers = lfrmWindow.lvwAssociatedUsers.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToList()
+                                                                                 lfrmWindow.btnCancel.PerformClick()
+                                                                                 Press(lfrmWindow.btnAdd)
+                                                                                 Return True
+                                                                             End Function)
+        lobjUser.Add("save pressed after the cancel", Function(m)
+                                                          Press(lfrmWindow.btnSave)
+                                                          Return True
+                                                      End Function)
+        lobjUser.Add("a tick for the window to answer", Function(m) True)
         Dim lobjMessages As List(Of String) = lobjUser.Run()
         Assert.Equal(2, lobjMessages.Count)
         Assert.Contains("Dealers", lobjMessages(0))

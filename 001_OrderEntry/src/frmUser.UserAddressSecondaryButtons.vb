@@ -294,7 +294,7 @@ Partial Public Class frmUser
 
             End If
 
-            EnableUserList(False)
+            EnableUserList(True)
 
         End If
 

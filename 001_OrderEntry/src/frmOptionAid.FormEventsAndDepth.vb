@@ -231,10 +231,12 @@ Partial Public Class frmOptionAid
 
     Public Sub MessageArrivedTouchline(ByVal objScripDetails As BroadcastReceiver.ScripDetails)
 
-        ' This switches off the cross-thread check for every control in the process, not just this
-        ' form, and it stays off after the form closes. Feed callbacks then write to controls
-        ' directly from whatever thread delivers the quote.
-        Control.CheckForIllegalCrossThreadCalls = False
+        ' The feed delivers quotes on its own thread; the quote is handed to the form's thread,
+        ' where its controls may be read and written.
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New Action(Of BroadcastReceiver.ScripDetails)(AddressOf MessageArrivedTouchline), objScripDetails)
+            Exit Sub
+        End If
         ' This check repeats at every tick, so switching to user input stops live updates from the
         ' next quote on.
         If (rbtnUserInput.Checked OrElse IsManualChecked = True) Then
@@ -325,7 +327,10 @@ Partial Public Class frmOptionAid
 
     Public Sub MessageArrived(ByVal pstrMessage As String)
 
-        Control.CheckForIllegalCrossThreadCalls = False
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New Action(Of String)(AddressOf MessageArrived), pstrMessage)
+            Exit Sub
+        End If
         If (rbtnUserInput.Checked OrElse IsManualChecked = True) Then
             Exit Sub
         End If

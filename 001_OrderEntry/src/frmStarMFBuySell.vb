@@ -219,7 +219,7 @@ Public Class frmStarMFBuySell
         strToken = _objUtilR.GetStraMFContracts(_objStringBuilder, cmbSchemeCode.Text, String.Empty, String.Empty, String.Empty).ToString
         ' The contract record is split on '|'. Field 0 is used as NAV, 8 as the minimum purchase
         ' amount and 14 as the minimum redemption quantity. Fields 12 and 18 also go into the
-        ' window title, so the record needs at least 19 fields.
+        ' window title when the record has them.
         mstrV = strToken.Split(New Char() {CChar("|")})
         EnableDisableControl(pblnIsPurchase, False)
     End Sub
@@ -273,14 +273,14 @@ Public Class frmStarMFBuySell
         If Not pIsPurchase Then
             btnPlaceOrder.Text = "&Sell(Num -)"
             lblAmountQty.Text = "&Amount"
-            ' Fields 18 and 14 of the contract record are read with no length check. An error text
-            ' from the lookup, which has one field, cannot reach this point safely.
-            Me.Text = "Sell Transaction" & "  " & mstrV(18) & " (" & mstrV(14)
+            ' Fields 18 and 14 of the contract record go into the title. An error text from the
+            ' lookup has one field, and then the title names only the side.
+            Me.Text = "Sell Transaction" & If(mstrV.Length > 18, "  " & mstrV(18) & " (" & mstrV(14), General.EMPTY_STRING)
             Me.TableLayoutPanel3.BackColor = Color.Red
             cmbTransactionType.SelectedIndex = 0
         Else
             Me.TableLayoutPanel3.BackColor = Color.DarkBlue
-            Me.Text = CMBuySellTitle & "  " & mstrV(12) & " (" & mstrV(8)
+            Me.Text = CMBuySellTitle & If(mstrV.Length > 12, "  " & mstrV(12) & " (" & mstrV(8), General.EMPTY_STRING)
             btnPlaceOrder.Text = "&Buy(Num +)"
             lblAmountQty.Text = "Amount"
         End If
